@@ -1,0 +1,34 @@
+Imports DevExpress.XtraBars
+
+Friend Module AFTBarModule
+    ''' <summary>
+    ''' If the bar has no control yet, this call does nothing.
+    ''' </summary>
+    Friend Sub AFTBarEnable(ByVal tb As Bar, ByVal enabled As Boolean)
+        Dim wn As Windows.Forms.Control = tb.GetBarControl
+        If wn Is Nothing Then
+            Exit Sub
+        End If
+        wn.Enabled = enabled
+    End Sub
+
+    ''' <summary>
+    ''' Reports False when the bar has no control, whatever it will later be set to.
+    ''' </summary>
+    Friend Function AFTBarEnabled(ByVal tb As Bar) As Boolean
+        Dim wn As Windows.Forms.Control = tb.GetBarControl
+        If wn Is Nothing Then
+            Return False
+        End If
+        Return wn.Enabled
+    End Function
+
+    Friend Sub AddToolBar(ByVal barDockControlTop As StandaloneBarDockControl, ByVal toolbar As Bar)
+        toolbar.CanDockStyle = BarCanDockStyle.Standalone
+        toolbar.StandaloneBarDockControl = barDockControlTop
+        toolbar.Visible = True
+
+        ' The dock height is fixed at 30 however many toolbars are added.
+        barDockControlTop.Height = 30
+    End Sub
+End Module

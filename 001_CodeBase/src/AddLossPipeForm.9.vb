@@ -1,0 +1,667 @@
+Imports C1.Win.C1FlexGrid.Classic
+
+Partial Friend Class AddLossPipeForm
+    Inherits System.Windows.Forms.Form
+
+    ''' <summary>
+    ''' LoadFlag stops the grid from being refiltered while the form is still filling its
+    ''' controls.
+    ''' </summary>
+    Private Sub CHK_Other_User_CheckStateChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CHK_Other_User.CheckStateChanged
+
+        If LoadFlag = True Then Exit Sub
+
+        FilterGrid(GRD_AddLoss_Others)
+
+        Exit Sub
+
+    End Sub
+
+    ''' <summary>
+    ''' Both flange check boxes refilter the same flanges grid.
+    ''' </summary>
+    Private Sub CHK_Flange_Other_CheckStateChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CHK_Flange_Other.CheckStateChanged
+
+        If LoadFlag = True Then Exit Sub
+
+        FilterGrid(GRD_AddLoss_Flanges)
+
+        Exit Sub
+
+    End Sub
+
+    Private Sub CHK_Flange_User_CheckStateChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CHK_Flange_User.CheckStateChanged
+
+        If LoadFlag = True Then Exit Sub
+
+        FilterGrid(GRD_AddLoss_Flanges)
+
+        Exit Sub
+    End Sub
+
+    Private Sub BTN_AddLoss_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTN_AddLoss.Click
+        AddAreaChange()
+    End Sub
+
+    ''' <summary>
+    ''' Removes the selected area change and keeps a selection near the same place, so the
+    ''' quantity box stays tied to an item.
+    ''' </summary>
+    Private Sub BTN_DeleteLoss_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTN_DeleteLoss.Click
+
+        ' Any exception from the removal or reselection is swallowed here, and the list stays
+        ' as it is.
+        Try
+            Dim Index As Integer
+
+            ' Index is read before removal, and the following item slides into that slot.
+            ' Deleting item 2 of 4 selects the former item 3; deleting item 4 of 4 selects the
+            ' new last item at index 2.
+            Index = LST_PipeLosses.SelectedIndex
+            LST_PipeLosses.AFTList.RemoveAt(LST_PipeLosses.SelectedIndex)
+
+            If Index <= LST_PipeLosses.AFTList.Count - 1 Then
+                LST_PipeLosses.SelectedIndex = Index
+
+            ElseIf LST_PipeLosses.AFTList.Count > 0 Then
+                LST_PipeLosses.SelectedIndex = LST_PipeLosses.AFTList.Count - 1
+
+            Else
+                ' With nothing left, quantity editing is shut off. The blank box matches the
+                ' empty-list rule in TXT_EditQuant_TextChanged.
+                BTN_DeleteLoss.Enabled = False
+
+                TXT_EditQuant.Text = ""
+                TXT_EditQuant.Enabled = False
+                LBL_EditQuant.Enabled = False
+
+            End If
+        Catch ex As Exception
+
+        End Try
+
+        ' This sits outside the Try, so the area-change total and count are refreshed even
+        ' when the removal failed.
+        CalcTotalKInList(LST_PipeLosses, LBL_TotalK_AreaChanges, mvarTotalCatK(CategoryEnum.cataches), mvarCatCount(CategoryEnum.cataches))
+
+    End Sub
+
+    ''' <summary>
+    ''' Keeps the quantity box at a whole number from 1 to 99 while area changes are listed, and
+    ''' blank once the list is empty. Each reassignment of Text below raises this event again,
+    ''' and the nested pass repeats the checks and the quantity update. A TextBox raises
+    ''' TextChanged only when the text actually differs, so the passes stop once the value
+    ''' already passes.
+    ''' </summary>
+    Private Sub TXT_EditQuant_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TXT_EditQuant.TextChanged
+
+        If EXE_Mode = True Then
+            ' Only in EXE_Mode are errors from the conversions or the list update skipped
+            ' silently. In any other mode they are raised.
+            On Error Resume Next
+
+        End If
+
+        ' A disabled delete button stands for an empty list here. In that case a value below 1
+        ' clears the box; with items present, anything below 1 becomes "1".
+        If CInteger(TXT_EditQuant.Text, False) < 1 And BTN_DeleteLoss.Enabled = False Then
+            TXT_EditQuant.Text = ""
+        ElseIf CInteger(TXT_EditQuant.Text, False) < 1 And BTN_DeleteLoss.Enabled = True Then
+            TXT_EditQuant.Text = "1"
+        Else
+            TXT_EditQuant.Text = ToSTR(CInteger(TXT_EditQuant.Text, False))
+
+        End If
+        ' The clamp runs after normalizing, so "150" is first written back as a number and
+        ' then replaced by "99". That second assignment starts a nested pass, which finds a
+        ' value in range.
+        If CInteger(TXT_EditQuant.Text, False) > 99 Then TXT_EditQuant.Text = "99"
+
+        ' Quantity and total change only while an item is selected. With no selection the text
+        ' is normalized but nothing is stored.
+        If LST_PipeLosses.SelectedItems.Count > 0 Then
+            ChngQuantity(LST_PipeLosses, TXT_EditQuant.Text)
+
+            CalcTotalKInList(LST_PipeLosses, LBL_TotalK_AreaChanges, mvarTotalCatK(CategoryEnum.cataches), mvarCatCount(CategoryEnum.cataches))
+
+        End If
+
+    End Sub
+
+    ''' <summary>
+    ''' The increment goes through TextChanged, so it is normalized there and never passes 99.
+    ''' </summary>
+    Private Sub LST_PipeLosses_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LST_PipeLosses.DoubleClick
+        TXT_EditQuant.Text = ToSTR(CInteger(TXT_EditQuant.Text, False) + 1)
+    End Sub
+
+    ''' <summary>
+    ''' All category grids share one post-edit routine, and each passes in its own total label.
+    ''' </summary>
+    Private Sub GRD_AddLoss_CheckValves_AfterEdit(ByVal sender As System.Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles GRD_AddLoss_CheckValves.AfterEdit
+
+        AddLoss_Grids_AfterEdit(GRD_AddLoss_CheckValves, LBL_TotalK_CheckValves)
+
+    End Sub
+
+    Private Sub GRD_AddLoss_EntranceExits_AfterEdit(ByVal sender As System.Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles GRD_AddLoss_EntranceExits.AfterEdit
+
+        AddLoss_Grids_AfterEdit(GRD_AddLoss_EntranceExits, LBL_TotalK_EntranceExits)
+
+    End Sub
+
+    Private Sub GRD_AddLoss_Flanges_AfterEdit(ByVal sender As System.Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles GRD_AddLoss_Flanges.AfterEdit
+
+        AddLoss_Grids_AfterEdit(GRD_AddLoss_Flanges, LBL_TotalK_Flanges)
+
+    End Sub
+
+    Private Sub GRD_AddLoss_Orifices_AfterEdit(ByVal sender As System.Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles GRD_AddLoss_Orifices.AfterEdit
+
+        AddLoss_Grids_AfterEdit(GRD_AddLoss_Orifices, LBL_TotalK_Orifices)
+
+    End Sub
+
+    Private Sub GRD_AddLoss_Others_AfterEdit(ByVal sender As System.Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles GRD_AddLoss_Others.AfterEdit
+
+        AddLoss_Grids_AfterEdit(GRD_AddLoss_Others, LBL_TotalK_Others)
+
+    End Sub
+
+    Private Sub GRD_AddLoss_Valves_AfterEdit(ByVal sender As System.Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles GRD_AddLoss_Valves.AfterEdit
+
+        AddLoss_Grids_AfterEdit(GRD_AddLoss_Valves, LBL_TotalK_Valves)
+
+    End Sub
+
+    Private Sub GRD_AddLoss_Bends_BackColorChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GRD_AddLoss_Bends.BackColorChanged
+
+    End Sub
+
+    ''' <summary>
+    ''' An edit goes ahead only when the shared pre-edit routine leaves GoodCancel True, and
+    ''' then only in column 1 or column 3. The other category grids below apply the same rule to
+    ''' their own labels and image.
+    ''' </summary>
+    Private Sub GRD_AddLoss_Bends_BeforeEdit(ByVal sender As System.Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles GRD_AddLoss_Bends.BeforeEdit
+
+        Dim GoodCancel As Boolean
+
+        AddLoss_Grids_BeforeEdit(GRD_AddLoss_Bends, LBL_ItemLoss_Bends, LBL_LossK_Bends, IMG_Component_Bends, GoodCancel)
+
+        If GoodCancel = False Then
+            e.Cancel = True
+        Else
+            ' The empty branches for columns 1 and 3 let those edits through. Every other
+            ' column is cancelled.
+            If e.Col = 1 Then
+            ElseIf e.Col = 3 Then
+            Else : e.Cancel = True
+            End If
+        End If
+
+    End Sub
+
+    Private Sub GRD_AddLoss_CheckValves_BeforeEdit(ByVal sender As System.Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles GRD_AddLoss_CheckValves.BeforeEdit
+
+        Dim GoodCancel As Boolean
+
+        AddLoss_Grids_BeforeEdit(GRD_AddLoss_CheckValves, LBL_ItemLoss_CheckValves, LBL_LossK_CheckValves, IMG_Component_CheckValves, GoodCancel)
+
+        If GoodCancel = False Then
+            e.Cancel = True
+        Else
+            If e.Col = 1 Then
+            ElseIf e.Col = 3 Then
+            Else : e.Cancel = True
+            End If
+        End If
+
+    End Sub
+
+    Private Sub GRD_AddLoss_EntranceExits_BeforeEdit(ByVal sender As System.Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles GRD_AddLoss_EntranceExits.BeforeEdit
+
+        Dim GoodCancel As Boolean
+
+        AddLoss_Grids_BeforeEdit(GRD_AddLoss_EntranceExits, LBL_ItemLoss_EntranceExits, LBL_LossK_EntranceExits, IMG_Component_EntranceExits, GoodCancel)
+
+        If GoodCancel = False Then
+            e.Cancel = True
+        Else
+            If e.Col = 1 Then
+            ElseIf e.Col = 3 Then
+            Else : e.Cancel = True
+            End If
+        End If
+
+    End Sub
+
+    Private Sub GRD_AddLoss_Flanges_BeforeEdit(ByVal sender As System.Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles GRD_AddLoss_Flanges.BeforeEdit
+
+        Dim GoodCancel As Boolean
+
+        AddLoss_Grids_BeforeEdit(GRD_AddLoss_Flanges, LBL_ItemLoss_Flanges, LBL_LossK_Flanges, IMG_Component_Flanges, GoodCancel)
+
+        If GoodCancel = False Then
+            e.Cancel = True
+        Else
+            If e.Col = 1 Then
+            ElseIf e.Col = 3 Then
+            Else : e.Cancel = True
+            End If
+        End If
+
+    End Sub
+
+    Private Sub GRD_AddLoss_Orifices_BeforeEdit(ByVal sender As System.Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles GRD_AddLoss_Orifices.BeforeEdit
+
+        Dim GoodCancel As Boolean
+
+        AddLoss_Grids_BeforeEdit(GRD_AddLoss_Orifices, LBL_ItemLoss_Orifices, LBL_LossK_Orifices, IMG_Component_Orifices, GoodCancel)
+
+        If GoodCancel = False Then
+            e.Cancel = True
+        Else
+            If e.Col = 1 Then
+            ElseIf e.Col = 3 Then
+            Else : e.Cancel = True
+            End If
+        End If
+
+    End Sub
+
+    Private Sub GRD_AddLoss_Others_BeforeEdit(ByVal sender As System.Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles GRD_AddLoss_Others.BeforeEdit
+
+        Dim GoodCancel As Boolean
+
+        AddLoss_Grids_BeforeEdit(GRD_AddLoss_Others, LBL_ItemLoss_Others, LBL_LossK_Others, IMG_Component_Others, GoodCancel)
+
+        If GoodCancel = False Then
+            e.Cancel = True
+        Else
+            If e.Col = 1 Then
+            ElseIf e.Col = 3 Then
+            Else : e.Cancel = True
+            End If
+        End If
+
+    End Sub
+
+    Private Sub GRD_AddLoss_Valves_BeforeEdit(ByVal sender As System.Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles GRD_AddLoss_Valves.BeforeEdit
+
+        Dim GoodCancel As Boolean
+
+        AddLoss_Grids_BeforeEdit(GRD_AddLoss_Valves, LBL_ItemLoss_Valves, LBL_LossK_Valves, IMG_Component_Valves, GoodCancel)
+
+        If GoodCancel = False Then
+            e.Cancel = True
+        Else
+            If e.Col = 1 Then
+            ElseIf e.Col = 3 Then
+            Else : e.Cancel = True
+            End If
+        End If
+
+    End Sub
+
+    ''' <summary>
+    ''' Every category grid validates the same way. Blank text is accepted as 0, text that is
+    ''' not numeric is rejected, and a negative value is rejected only in column 1, so column 3
+    ''' may hold a negative number.
+    ''' </summary>
+    Private Sub GRD_AddLoss_CheckValves_ValidateEdit(ByVal sender As System.Object, ByVal e As C1.Win.C1FlexGrid.ValidateEditEventArgs) Handles GRD_AddLoss_CheckValves.ValidateEdit
+
+        Dim msg As String
+
+        With GRD_AddLoss_CheckValves
+            ' Writing "0" into EditText makes an empty cell commit as zero instead of blank.
+            If Len(.EditText) = 0 Then
+                .EditText = "0"
+
+            ElseIf IsNumeric(.EditText) = False Then
+                msg = "Only real numbers are allowed for the quantity."
+                msg &= " Please enter a new quantity."
+                MsgBox(msg, MsgBoxStyle.Exclamation, AFTAppName)
+                e.Cancel = True
+                Exit Sub
+
+            ElseIf CSingle(.EditText, False, False) < 0 And e.Col = 1 Then
+                msg = "The quantity cannot be negative."
+                msg &= " Please enter a new quantity."
+                MsgBox(msg, MsgBoxStyle.Exclamation, AFTAppName)
+                e.Cancel = True
+                Exit Sub
+
+            End If
+            e.Cancel = False
+        End With
+
+    End Sub
+
+    Private Sub GRD_AddLoss_EntranceExits_ValidateEdit(ByVal sender As System.Object, ByVal e As C1.Win.C1FlexGrid.ValidateEditEventArgs) Handles GRD_AddLoss_EntranceExits.ValidateEdit
+
+        Dim msg As String
+
+        With GRD_AddLoss_EntranceExits
+            If Len(.EditText) = 0 Then
+                .EditText = "0"
+
+            ElseIf IsNumeric(.EditText) = False Then
+                msg = "Only real numbers are allowed for the quantity."
+                msg &= " Please enter a new quantity."
+                MsgBox(msg, MsgBoxStyle.Exclamation, AFTAppName)
+                e.Cancel = True
+                Exit Sub
+
+            ElseIf CSingle(.EditText, False, False) < 0 And e.Col = 1 Then
+                msg = "The quantity cannot be negative."
+                msg &= " Please enter a new quantity."
+                MsgBox(msg, MsgBoxStyle.Exclamation, AFTAppName)
+                e.Cancel = True
+                Exit Sub
+
+            End If
+            e.Cancel = False
+        End With
+
+    End Sub
+
+    Private Sub GRD_AddLoss_Flanges_ValidateEdit(ByVal sender As System.Object, ByVal e As C1.Win.C1FlexGrid.ValidateEditEventArgs) Handles GRD_AddLoss_Flanges.ValidateEdit
+
+        Dim msg As String
+
+        With GRD_AddLoss_Flanges
+            If Len(.EditText) = 0 Then
+                .EditText = "0"
+
+            ElseIf IsNumeric(.EditText) = False Then
+                msg = "Only real numbers are allowed for the quantity."
+                msg &= " Please enter a new quantity."
+                MsgBox(msg, MsgBoxStyle.Exclamation, AFTAppName)
+                e.Cancel = True
+                Exit Sub
+
+            ElseIf CSingle(.EditText, False, False) < 0 And e.Col = 1 Then
+                msg = "The quantity cannot be negative."
+                msg &= " Please enter a new quantity."
+                MsgBox(msg, MsgBoxStyle.Exclamation, AFTAppName)
+                e.Cancel = True
+                Exit Sub
+
+            End If
+            e.Cancel = False
+        End With
+
+    End Sub
+
+    Private Sub GRD_AddLoss_Orifices_ValidateEdit(ByVal sender As System.Object, ByVal e As C1.Win.C1FlexGrid.ValidateEditEventArgs) Handles GRD_AddLoss_Orifices.ValidateEdit
+
+        Dim msg As String
+
+        With GRD_AddLoss_Orifices
+            If Len(.EditText) = 0 Then
+                .EditText = "0"
+
+            ElseIf IsNumeric(.EditText) = False Then
+                msg = "Only real numbers are allowed for the quantity."
+                msg &= " Please enter a new quantity."
+                MsgBox(msg, MsgBoxStyle.Exclamation, AFTAppName)
+                e.Cancel = True
+                Exit Sub
+
+            ElseIf CSingle(.EditText, False, False) < 0 And e.Col = 1 Then
+                msg = "The quantity cannot be negative."
+                msg &= " Please enter a new quantity."
+                MsgBox(msg, MsgBoxStyle.Exclamation, AFTAppName)
+                e.Cancel = True
+                Exit Sub
+
+            End If
+            e.Cancel = False
+        End With
+
+    End Sub
+
+    Private Sub GRD_AddLoss_Others_ValidateEdit(ByVal sender As System.Object, ByVal e As C1.Win.C1FlexGrid.ValidateEditEventArgs) Handles GRD_AddLoss_Others.ValidateEdit
+
+        Dim msg As String
+
+        With GRD_AddLoss_Others
+            If Len(.EditText) = 0 Then
+                .EditText = "0"
+
+            ElseIf IsNumeric(.EditText) = False Then
+                msg = "Only real numbers are allowed for the quantity."
+                msg &= " Please enter a new quantity."
+                MsgBox(msg, MsgBoxStyle.Exclamation, AFTAppName)
+                e.Cancel = True
+                Exit Sub
+
+            ElseIf CSingle(.EditText, False, False) < 0 And e.Col = 1 Then
+                msg = "The quantity cannot be negative."
+                msg &= " Please enter a new quantity."
+                MsgBox(msg, MsgBoxStyle.Exclamation, AFTAppName)
+                e.Cancel = True
+                Exit Sub
+
+            End If
+            e.Cancel = False
+        End With
+
+    End Sub
+
+    Private Sub GRD_AddLoss_Valves_ValidateEdit(ByVal sender As System.Object, ByVal e As C1.Win.C1FlexGrid.ValidateEditEventArgs) Handles GRD_AddLoss_Valves.ValidateEdit
+
+        Dim msg As String
+
+        With GRD_AddLoss_Valves
+            If Len(.EditText) = 0 Then
+                .EditText = "0"
+
+            ElseIf IsNumeric(.EditText) = False Then
+                msg = "Only real numbers are allowed for the quantity."
+                msg &= " Please enter a new quantity."
+                MsgBox(msg, MsgBoxStyle.Exclamation, AFTAppName)
+                e.Cancel = True
+                Exit Sub
+
+            ElseIf CSingle(.EditText, False, False) < 0 And e.Col = 1 Then
+                msg = "The quantity cannot be negative."
+                msg &= " Please enter a new quantity."
+                MsgBox(msg, MsgBoxStyle.Exclamation, AFTAppName)
+                e.Cancel = True
+                Exit Sub
+
+            End If
+            e.Cancel = False
+        End With
+
+    End Sub
+
+    ''' <summary>
+    ''' An abrupt change has no angle, so the angle selector is turned off before K is
+    ''' recomputed.
+    ''' </summary>
+    Private Sub OPT_Shape_Abrupt_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OPT_Shape_Abrupt.CheckedChanged
+
+        If LoadFlag = True Then Exit Sub
+
+        LBL_AreaChangeSource.Text = "Source: Idelchik"
+
+        LBL_AreaChangeAngleHeader.Enabled = False
+        CMB_AreaChangeAngle.Enabled = False
+
+        CMB_AreaChangeAngle.BindStart()
+        CMB_AreaChangeAngle.BindEnd()
+
+        Call CurrentAC_K()
+
+    End Sub
+
+    ''' <summary>
+    ''' A conical change depends on an angle, so the angle list is reloaded before K is
+    ''' recomputed.
+    ''' </summary>
+    Private Sub OPT_Shape_Conical_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OPT_Shape_Conical.CheckedChanged
+
+        If LoadFlag = True Then Exit Sub
+
+        LBL_AreaChangeSource.Text = "Source: Crane"
+
+        LBL_AreaChangeAngleHeader.Enabled = True
+        CMB_AreaChangeAngle.Enabled = True
+
+        LoadACAngles()
+
+        Call CurrentAC_K()
+
+    End Sub
+
+    ''' <summary>
+    ''' CheckedChanged also fires on the radio button that lost its check. Only the newly
+    ''' checked button does the work, so it runs once per switch.
+    ''' </summary>
+    Private Sub OPT_AreaChangeType_Cont_to_SmallArea_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OPT_AreaChangeType_Cont_to_SmallArea.CheckedChanged
+        Dim Txt As String
+
+        If LoadFlag = True Then Exit Sub
+
+        If OPT_AreaChangeType_Cont_to_SmallArea.Checked = False Then Exit Sub
+
+        ' The ratio text is saved before LoadACAreaRatio refills the list for the new change
+        ' type.
+        Txt = CMB_AreaChangeAreaRatio.Text
+
+        Call LoadACAreaRatio()
+
+        If Len(Txt) > 0 Then
+            CMB_AreaChangeAreaRatio.SelectedIndex = Find_ComboBox_ListIndex(CMB_AreaChangeAreaRatio, Txt, False, False)
+
+            CMB_AreaChangeAreaRatio.SelectedIndex = CMB_AreaChangeAreaRatio.AFTList.Count - 1
+
+        Else
+            ' K is recomputed directly here only when no ratio had been chosen before.
+            Call CurrentAC_K()
+        End If
+
+        Call ChangeImage(0, 0)
+
+        Exit Sub
+
+    End Sub
+
+    Private Sub OPT_AreaChangeType_Exp_to_PipeArea_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OPT_AreaChangeType_Exp_to_PipeArea.CheckedChanged
+        Dim Txt As String
+
+        If LoadFlag = True Then Exit Sub
+
+        If OPT_AreaChangeType_Exp_to_PipeArea.Checked = False Then Exit Sub
+
+        Txt = CMB_AreaChangeAreaRatio.Text
+
+        Call LoadACAreaRatio()
+
+
+        If Len(Txt) > 0 Then
+            CMB_AreaChangeAreaRatio.SelectedIndex = Find_ComboBox_ListIndex(CMB_AreaChangeAreaRatio, Txt, False, False)
+
+            CMB_AreaChangeAreaRatio.SelectedIndex = CMB_AreaChangeAreaRatio.AFTList.Count - 1
+
+        Else
+            Call CurrentAC_K()
+        End If
+
+        Call ChangeImage(1, 0)
+
+        Exit Sub
+
+    End Sub
+
+    Private Sub OPT_AreaChangeType_Cont_to_PipeArea_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OPT_AreaChangeType_Cont_to_PipeArea.CheckedChanged
+        Dim Txt As String
+
+        If LoadFlag = True Then Exit Sub
+
+        If OPT_AreaChangeType_Cont_to_PipeArea.Checked = False Then Exit Sub
+
+        Txt = CMB_AreaChangeAreaRatio.Text
+
+        Call LoadACAreaRatio()
+
+
+        If Len(Txt) > 0 Then
+            CMB_AreaChangeAreaRatio.SelectedIndex = Find_ComboBox_ListIndex(CMB_AreaChangeAreaRatio, Txt, False, False)
+
+            ' If the earlier ratio is not in the new list, the first entry is chosen instead.
+            If CMB_AreaChangeAreaRatio.SelectedIndex < 0 Then CMB_AreaChangeAreaRatio.SelectedIndex = 0
+
+        Else
+            Call CurrentAC_K()
+        End If
+
+        Call ChangeImage(2, 0)
+
+        Exit Sub
+
+    End Sub
+
+    Private Sub OPT_AreaChangeType_Exp_to_LargerArea_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OPT_AreaChangeType_Exp_to_LargerArea.CheckedChanged
+        Dim Txt As String
+
+        If LoadFlag = True Then Exit Sub
+
+        If OPT_AreaChangeType_Exp_to_LargerArea.Checked = False Then Exit Sub
+
+        Txt = CMB_AreaChangeAreaRatio.Text
+
+        Call LoadACAreaRatio()
+
+        If Len(Txt) > 0 Then
+            CMB_AreaChangeAreaRatio.SelectedIndex = Find_ComboBox_ListIndex(CMB_AreaChangeAreaRatio, Txt, False, False)
+
+            ' Same fallback as the contraction to pipe area: the first ratio is used when the
+            ' earlier one is not offered.
+            If CMB_AreaChangeAreaRatio.SelectedIndex < 0 Then CMB_AreaChangeAreaRatio.SelectedIndex = 0
+
+        Else
+            Call CurrentAC_K()
+        End If
+
+        Call ChangeImage(3, 0)
+
+        Exit Sub
+
+    End Sub
+
+    ''' <summary>
+    ''' Shows the literature reference for the chosen shape and change type. Abrupt contractions
+    ''' and abrupt expansions each have their own Idelchik entry, while conical ones share one
+    ''' Crane entry. When no shape and type combination matches, no message is shown.
+    ''' </summary>
+    Private Sub IMG_Component_AreaChanges_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+
+        Dim msg As String
+
+        msg = ""
+
+        If (OPT_AreaChangeType_Cont_to_SmallArea.Checked = True Or OPT_AreaChangeType_Cont_to_PipeArea.Checked = True) And OPT_Shape_Abrupt.Checked = True Then
+            msg = LiteratureText(CAddLoss.addlossSourceEnum.addlossSourceIdelchik, "198")
+
+        ElseIf (OPT_AreaChangeType_Exp_to_PipeArea.Checked = True Or OPT_AreaChangeType_Exp_to_LargerArea.Checked = True) And OPT_Shape_Abrupt.Checked = True Then
+            msg = LiteratureText(CAddLoss.addlossSourceEnum.addlossSourceIdelchik, "208")
+
+        ElseIf (OPT_AreaChangeType_Cont_to_SmallArea.Checked = True Or OPT_AreaChangeType_Cont_to_PipeArea.Checked = True) And OPT_Shape_Conical.Checked = True Then
+            msg = LiteratureText(CAddLoss.addlossSourceEnum.addlossSourceCrane, "A-26")
+
+        ElseIf (OPT_AreaChangeType_Exp_to_PipeArea.Checked = True Or OPT_AreaChangeType_Exp_to_LargerArea.Checked = True) And OPT_Shape_Conical.Checked = True Then
+            msg = LiteratureText(CAddLoss.addlossSourceEnum.addlossSourceCrane, "A-26")
+
+        End If
+
+        If Len(msg) > 0 Then
+            MsgBox(msg, MsgBoxStyle.Information, AFTAppName)
+        End If
+
+    End Sub
+
+End Class

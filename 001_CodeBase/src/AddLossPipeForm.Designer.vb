@@ -1,0 +1,53 @@
+Partial Class AddLossPipeForm
+    Inherits System.Windows.Forms.Form
+
+    Public WithEvents LBL_ItemLoss_Valves As System.Windows.Forms.Label
+    Public WithEvents IMG_Butterfly As System.Windows.Forms.PictureBox
+    Public WithEvents IMG_Component_Valves As System.Windows.Forms.PictureBox
+    Public WithEvents LBL_TitleTotalK_Valves As System.Windows.Forms.Label
+    Public WithEvents LBL_TotalK_Valves As System.Windows.Forms.Label
+    Public WithEvents _FRM_TabFolder_2 As System.Windows.Forms.Panel
+    Public WithEvents TAB_Valves As C1.Win.C1Command.C1DockingTabPage
+    Public WithEvents OPT_GridCollapseAll_CheckValves As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_GridShowAll_CheckValves As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_GridCollapseToUsed_CheckValves As System.Windows.Forms.RadioButton
+    Public WithEvents CHK_CheckValve_User As System.Windows.Forms.CheckBox
+    Public WithEvents CHK_CheckValve_Crane As System.Windows.Forms.CheckBox
+    Public WithEvents CHK_CheckValve_Idelchik As System.Windows.Forms.CheckBox
+    Public WithEvents CHK_CheckValve_Miller As System.Windows.Forms.CheckBox
+    Public WithEvents FRM_Source_CheckValves As System.Windows.Forms.GroupBox
+    Public WithEvents GRD_AddLoss_CheckValves As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
+    Public WithEvents LBL_ItemInfo_CheckValves As System.Windows.Forms.Label
+    Public WithEvents LBL_ItemLossHeader_CheckValves As System.Windows.Forms.Label
+    Public WithEvents LBL_ItemLoss_CheckValves As System.Windows.Forms.Label
+    Public WithEvents LBL_TitleTotalK_CheckValves As System.Windows.Forms.Label
+    Public WithEvents LBL_TotalK_CheckValves As System.Windows.Forms.Label
+    Public WithEvents IMG_Component_CheckValves As System.Windows.Forms.PictureBox
+    Public WithEvents LBL_LossK_CheckValves As System.Windows.Forms.Label
+    Public WithEvents _FRM_TabFolder_3 As System.Windows.Forms.Panel
+    Public WithEvents TAB_CheckValves As C1.Win.C1Command.C1DockingTabPage
+    Public WithEvents OPT_GridCollapseAll_Orifices As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_GridShowAll_Orifices As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_GridCollapseToUsed_Orifices As System.Windows.Forms.RadioButton
+    Public WithEvents CHK_Orifice_Crane As System.Windows.Forms.CheckBox
+    Public WithEvents CHK_Orifice_Idelchik As System.Windows.Forms.CheckBox
+    Public WithEvents CHK_Orifice_Miller As System.Windows.Forms.CheckBox
+    Public WithEvents CHK_Orifice_User As System.Windows.Forms.CheckBox
+    Public WithEvents FRM_Source_Orifices As System.Windows.Forms.GroupBox
+    Public WithEvents GRD_AddLoss_Orifices As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
+    Public WithEvents LBL_LossK_Orifices As System.Windows.Forms.Label
+    Public WithEvents LBL_ItemInfo_Orifices As System.Windows.Forms.Label
+    Public WithEvents LBL_ItemLossHeader_Orifices As System.Windows.Forms.Label
+    Public WithEvents LBL_ItemLoss_Orifices As System.Windows.Forms.Label
+    Public WithEvents LBL_TotalK_Orifices As System.Windows.Forms.Label
+    Public WithEvents LBL_TitleTotalK_Orifices As System.Windows.Forms.Label
+    Public WithEvents IMG_Component_Orifices As System.Windows.Forms.PictureBox
+    Public WithEvents _FRM_TabFolder_4 As System.Windows.Forms.Panel
+    Public WithEvents TAB_Orifices As C1.Win.C1Command.C1DockingTabPage
+    Public WithEvents OPT_AreaChangeType_Cont_to_SmallArea As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_AreaChangeType_Exp_to_PipeArea As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_AreaChangeType_Cont_to_PipeArea As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_AreaChangeType_Exp_to_LargerArea As System.Windows.Forms.RadioButton
+    Public WithEvents FRA_AreaChangeTypes As System.Windows.Forms.GroupBox
+    Public WithEvents CMB_AreaChangeAreaRatio As AFTComboBox
+End Class

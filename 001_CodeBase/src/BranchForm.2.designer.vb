@@ -1,0 +1,75 @@
+Partial Class BranchForm
+    Inherits System.Windows.Forms.Form
+
+#Region "Windows Form Designer generated code "
+    Public WithEvents LBL_EventSecondObject_FirstEvent As System.Windows.Forms.Label
+    Public WithEvents LBL_EventFirstObject_FirstEvent As System.Windows.Forms.Label
+    Public WithEvents LBL_EventValue_FirstEvent As System.Windows.Forms.Label
+    Public WithEvents LBL_EventParameter_FirstEvent As System.Windows.Forms.Label
+    Public WithEvents FRM_EventTab_FirstEvent As System.Windows.Forms.Panel
+    Public WithEvents TAB_Event_FirstEvent As C1.Win.C1Command.C1DockingTabPage
+    Public WithEvents CMB_EventParameter_SecondEvent As AFTComboBox
+    Public WithEvents CMB_EventValueUnits_SecondEvent As AFTComboBox
+    Public WithEvents TXT_EventValue_SecondEvent As System.Windows.Forms.TextBox
+    Public WithEvents CMB_EventFirstLocation_SecondEvent As AFTComboBox
+    Public WithEvents CMB_EventFirstObject_SecondEvent As AFTComboBox
+    Public WithEvents CMB_EventSecondLocation_SecondEvent As AFTComboBox
+    Public WithEvents CMB_EventSecondObject_SecondEvent As AFTComboBox
+    Public WithEvents CMB_EventOperator_SecondEvent As AFTComboBox
+    Public WithEvents LBL_EventParameter_SecondEvent As System.Windows.Forms.Label
+    Public WithEvents LBL_EventValue_SecondEvent As System.Windows.Forms.Label
+    Public WithEvents LBL_EventFirstObject_SecondEvent As System.Windows.Forms.Label
+    Public WithEvents LBL_EventSecondObject_SecondEvent As System.Windows.Forms.Label
+    Public WithEvents LBL_Operator_SecondEvent As System.Windows.Forms.Label
+    Public WithEvents FRM_EventTab_SecondEvent As System.Windows.Forms.Panel
+    Public WithEvents TAB_Event_SecondEvent As C1.Win.C1Command.C1DockingTabPage
+    Public WithEvents TAB_Event As C1.Win.C1Command.C1DockingTab
+    Public WithEvents FRM_Event As System.Windows.Forms.GroupBox
+    Public WithEvents OPT_ApplyTransient_Ignore As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_ApplyTransient_None As System.Windows.Forms.RadioButton
+    Public WithEvents FRM_ApplyTransient As System.Windows.Forms.GroupBox
+    Public WithEvents _FRM_TabFolder_1 As System.Windows.Forms.Panel
+    Public WithEvents TAB_Transient As C1.Win.C1Command.C1DockingTabPage
+    Public WithEvents BTN_ChangeIcon As System.Windows.Forms.Button
+    Public WithEvents CMB_IconSize As AFTComboBox
+    Public WithEvents CHK_DefaultIconSize As System.Windows.Forms.CheckBox
+    Public WithEvents IMG_Icon As System.Windows.Forms.PictureBox
+    Public WithEvents LBL_IconSize As System.Windows.Forms.Label
+    Public WithEvents FRM_Icon As System.Windows.Forms.GroupBox
+    Public WithEvents CHK_DisplayName As System.Windows.Forms.CheckBox
+    Public WithEvents CHK_DisplayNumber As System.Windows.Forms.CheckBox
+    Public WithEvents FRM_Display As System.Windows.Forms.GroupBox
+    Public WithEvents TXT_DesignFactorJct As System.Windows.Forms.TextBox
+    Public WithEvents LBL_DesignFactorJct As System.Windows.Forms.Label
+    Public WithEvents FRM_Design As System.Windows.Forms.GroupBox
+    Public WithEvents TXT_InitialTemperature As System.Windows.Forms.TextBox
+    Public WithEvents CMB_InitialTemperatureUnits As AFTComboBox
+    Public WithEvents CMB_InitialPressureUnits As AFTComboBox
+    Public WithEvents TXT_InitialPressure As System.Windows.Forms.TextBox
+    Public WithEvents OPT_InitialPressure_Pressure As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_InitialPressure_Head As System.Windows.Forms.RadioButton
+    Public WithEvents LBL_InitialPressure As System.Windows.Forms.Label
+    Public WithEvents LBL_InitialTemperature As System.Windows.Forms.Label
+    Public WithEvents FRM_InitialPressure As System.Windows.Forms.GroupBox
+    Public WithEvents OPT_SpecialCondition_None As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_SpecialCondition_Closed As System.Windows.Forms.RadioButton
+    Public WithEvents FRM_SpecialCondition As System.Windows.Forms.GroupBox
+    Public WithEvents CHK_ImposedFlow As System.Windows.Forms.CheckBox
+    Public WithEvents OPT_Flow_Volumetric As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_Flow_Mass As System.Windows.Forms.RadioButton
+    Public WithEvents CMB_FlowUnits As AFTComboBox
+    Public WithEvents TXT_Flow As System.Windows.Forms.TextBox
+    Public WithEvents TXT_BoundaryTemperature As System.Windows.Forms.TextBox
+    Public WithEvents CMB_BoundaryTemperatureUnits As AFTComboBox
+    Public WithEvents CMB_Fluid As AFTComboBox
+    Public WithEvents OPT_Temperature_Enthalpy As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_Temperature_Temperature As System.Windows.Forms.RadioButton
+    Public WithEvents LBL_Fluid As System.Windows.Forms.Label
+    Public WithEvents LBL_Flow As System.Windows.Forms.Label
+    Public WithEvents LBL_BoundaryTemperature As System.Windows.Forms.Label
+    Public WithEvents FRM_Flow As System.Windows.Forms.GroupBox
+    Public WithEvents _FRM_TabFolder_2 As System.Windows.Forms.Panel
+    Public WithEvents TAB_Optional As C1.Win.C1Command.C1DockingTabPage
+    Public WithEvents LST_CostsInfo As AFTListBox
+#End Region 
+End Class

@@ -1,0 +1,55 @@
+Partial Class DatabaseManagerForm
+    Inherits System.Windows.Forms.Form
+
+    Public WithEvents CHK_ScaleTableFlags_PumpPower As System.Windows.Forms.CheckBox
+    Public WithEvents CHK_ScaleTableFlags_ControlValveCv As System.Windows.Forms.CheckBox
+    Public WithEvents BTN_UserCostUnity As System.Windows.Forms.Button
+    Public WithEvents LST_CostDatabases As CodeBase.RENVEVIAListBox
+    Public WithEvents GRD_GlobalMultipliers As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
+    Public WithEvents LBL_Comment As System.Windows.Forms.Label
+    Public WithEvents LBL_ScaleTableFlags As System.Windows.Forms.Label
+    Public WithEvents LBL_CostDatabases As System.Windows.Forms.Label
+    Public WithEvents LBL_Global As System.Windows.Forms.Label
+    Public WithEvents TAB_CostDatabaseInfo As C1.Win.C1Command.C1DockingTabPage
+    Public WithEvents TAB_Associations As C1.Win.C1Command.C1DockingTabPage
+    Public WithEvents BTN_TransferItems_Move As System.Windows.Forms.Button
+    Public WithEvents BTN_TransferItems_Copy As System.Windows.Forms.Button
+    Public WithEvents BTN_SelTarget_All As System.Windows.Forms.Button
+    Public WithEvents BTN_SelTarget_None As System.Windows.Forms.Button
+    Public WithEvents BTN_DeleteTargetItem As System.Windows.Forms.Button
+    Public WithEvents BTN_SelTarget_Invert As System.Windows.Forms.Button
+    Public WithEvents CMB_TargetSection As CodeBase.RENVEVIAComboBox
+    Public WithEvents BTN_DeleteSection As System.Windows.Forms.Button
+    Public WithEvents LST_TargetDBItems As CodeBase.RENVEVIACheckedListBox
+    Public WithEvents BTN_DeleteDB As System.Windows.Forms.Button
+    Public WithEvents BTN_AddNewDB As System.Windows.Forms.Button
+    Public WithEvents BTN_SelectTargetDB As System.Windows.Forms.Button
+    Public WithEvents BTN_TargetContent As System.Windows.Forms.Button
+    Public WithEvents LBL_ChangingSectionType As System.Windows.Forms.Label
+    Public WithEvents LBL_TargetDBFileName As System.Windows.Forms.Label
+    Public WithEvents LBL_ChangingDBTitleHeader As System.Windows.Forms.Label
+    Public WithEvents LBL_TargetDBTitle As System.Windows.Forms.Label
+    Public WithEvents LBL_ChangingDBFileNameHeader As System.Windows.Forms.Label
+    Public WithEvents LBL_TargetItemsHeader As System.Windows.Forms.Label
+    Public WithEvents FRM_EditDB As System.Windows.Forms.GroupBox
+    Public WithEvents BTN_SelSource_All As System.Windows.Forms.Button
+    Public WithEvents BTN_SelSource_None As System.Windows.Forms.Button
+    Public WithEvents BTN_SelSource_Invert As System.Windows.Forms.Button
+    Public WithEvents CMB_SourceSection As CodeBase.RENVEVIAComboBox
+    Public WithEvents BTN_SelectSourceDB As System.Windows.Forms.Button
+    Public WithEvents LST_SourceDBItems As CodeBase.RENVEVIACheckedListBox
+    Public WithEvents OPT_SourceDBType_Other As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_SourceDBType_LocalUDB As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_SourceDBType_CurrentModel As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_SourceDBType_AvailableExt As System.Windows.Forms.RadioButton
+    Public WithEvents LBL_SourceSectionType As System.Windows.Forms.Label
+    Public WithEvents LBL_SourceDBTitle As System.Windows.Forms.Label
+    Public WithEvents LBL_SourceDBTitleHeader As System.Windows.Forms.Label
+    Public WithEvents LBL_SourceDBFileName As System.Windows.Forms.Label
+    Public WithEvents LBL_SourceItemsHeader As System.Windows.Forms.Label
+    Public WithEvents LBL_SourceDBFileNameHeader As System.Windows.Forms.Label
+    Public WithEvents FRM_SourceDB As System.Windows.Forms.GroupBox
+    Public WithEvents TAB_EditDatabase As C1.Win.C1Command.C1DockingTabPage
+    Public WithEvents TAB_Databases As C1.Win.C1Command.C1DockingTab
+    Public WithEvents BTN_SameAsParent As System.Windows.Forms.Button
+End Class

@@ -1,0 +1,79 @@
+Partial Class GraphForm
+    Inherits System.Windows.Forms.UserControl
+
+    Friend WithEvents txtMajor As System.Windows.Forms.TextBox
+    Friend WithEvents txtMin As System.Windows.Forms.TextBox
+    Friend WithEvents txtMax As System.Windows.Forms.TextBox
+    Friend WithEvents Panel5 As System.Windows.Forms.Panel
+
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents cmAnnot As C1.Win.C1Command.C1ContextMenu
+    Friend WithEvents tb_Gr_LabelLink2 As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents tb_gr_DeleteAnnotLink As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents tb_gr_DeleteAnnot As C1.Win.C1Command.C1Command
+    Friend WithEvents RangeControl1 As DevExpress.XtraEditors.RangeControl
+    Friend WithEvents C1CommandLink9 As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents tb_gr_ShowRangeFinder As C1.Win.C1Command.C1Command
+    Friend WithEvents tb_ResetLink As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents tb_ResetDefault As C1.Win.C1Command.C1Command
+    Friend WithEvents tb_gr_Series As C1.Win.C1Command.C1Command
+    Friend WithEvents tb_ResetLast As C1.Win.C1Command.C1Command
+    Friend WithEvents C1CommandLink13 As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents tb_gr_Save As C1.Win.C1Command.C1Command
+    Friend WithEvents C1CommandLink11 As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents tb_gr_SaveAs As C1.Win.C1Command.C1Command
+    Friend WithEvents tb_gr_SaveLink As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents tb_gr_SaveAsLink As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents cmFormat As C1.Win.C1Command.C1ContextMenu
+    Friend WithEvents tb_gr_FontGetLink As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents tb_Gr_FmtTitleLink As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents tb_Gr_FmtTitle As C1.Win.C1Command.C1Command
+    Friend WithEvents tb_Gr_FmtAxisXLink As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents tb_Gr_FmtAxisX As C1.Win.C1Command.C1Command
+    Friend WithEvents tb_gr_FmtAxisYLink As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents tb_gr_FmtAxisY As C1.Win.C1Command.C1Command
+    Friend WithEvents tb_gr_FmtLegendLink As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents tb_gr_FmtLegend As C1.Win.C1Command.C1Command
+    Friend WithEvents tb_gr_FmtPlotLinesLink As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents tb_gr_FmtPlotLines As C1.Win.C1Command.C1Command
+    Friend WithEvents tb_ResetLastLink As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents tb_ResetDefaultLink As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents tb_gr_FormatLink As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents tb_gr_FormatDetail As C1.Win.C1Command.C1Command
+    Friend WithEvents tb_gr_CrossHairLink12 As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents tb_gr_ShowRangeFinderLink As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents C1CommandLink14 As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents tb_gr_showhide As C1.Win.C1Command.C1Command
+    Friend WithEvents tb_gr_LegendShowCheckMarksLinkXX As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents tb_gr_LegendShowCheckMarks As C1.Win.C1Command.C1Command
+    Friend WithEvents C1CommandLink4 As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents tb_gr_LegendShowCheckMarksLink5 As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents tb_GR_LegendLinkX As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents tb_gr_LegendShowCheckMarksLinkX As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents C1CommandLink12 As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents C1CommandLink15 As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents C1CommandLink17 As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents C1CommandLink16 As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents tb_gr_Zoom100 As C1.Win.C1Command.C1Command
+    Friend WithEvents C1CommandLink18 As C1.Win.C1Command.C1CommandLink
+    Public WithEvents C1CommandDockTop As C1.Win.C1Command.C1CommandDock
+    Friend WithEvents C1CommandLink3 As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents tb_gr_FormatQuick As C1.Win.C1Command.C1Command
+    Friend WithEvents lblError As System.Windows.Forms.Label
+    Friend WithEvents btnError As System.Windows.Forms.Button
+    Friend WithEvents C1CommandLink5 As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents tb_gr_SaveOverwrite As C1.Win.C1Command.C1Command
+    Friend WithEvents sld_AnimateTime As CodeBase.AFTTrackBar
+    Friend WithEvents sld_AnimateSpeed As CodeBase.AFTTrackBar
+
+    Friend WithEvents pnl_TimeSpeed As System.Windows.Forms.Panel
+    Friend WithEvents C1CommandLink10 As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents C1CommandLink7 As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents tb_gr_AddNewTab As C1.Win.C1Command.C1Command
+    Friend WithEvents lstData As System.Windows.Forms.TreeView
+    Friend WithEvents Splitter2 As System.Windows.Forms.Splitter
+
+End Class

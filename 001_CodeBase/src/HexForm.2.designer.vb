@@ -1,0 +1,65 @@
+Partial Class HexForm
+    Inherits System.Windows.Forms.Form
+
+    Public WithEvents FRM_FrictionDatabase As System.Windows.Forms.GroupBox
+    Public WithEvents CMB_FrictionType As CodeBase.AFTComboBox
+    Public WithEvents TXT_Friction As System.Windows.Forms.TextBox
+    Public WithEvents CMB_FrictionUnits As CodeBase.AFTComboBox
+    Public WithEvents BTN_LoadDefaultFrictionDataSet As System.Windows.Forms.Button
+    Public WithEvents FRM_Friction As System.Windows.Forms.GroupBox
+    Public WithEvents TXT_Loss As System.Windows.Forms.TextBox
+
+    Public WithEvents LBL_MultiplierDiameterUnits As System.Windows.Forms.Label
+    Public WithEvents LBL_OptionalColor As System.Windows.Forms.Label
+    Public WithEvents BTN_EditLossGrid As System.Windows.Forms.Button
+    Public WithEvents GRD_LossMultiplier As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
+    Public WithEvents PIC_ButtonImage As System.Windows.Forms.PictureBox
+    Public WithEvents CMB_MultiplierDiameterUnits As CodeBase.AFTComboBox
+    Public WithEvents TXT_Check As System.Windows.Forms.TextBox
+    Public WithEvents BTN_ScaleMultiplier As System.Windows.Forms.Button
+    Public WithEvents BTN_GetNominalID As System.Windows.Forms.Button
+    Public WithEvents TAB_Curve_LossMultipliers As C1.Win.C1Command.C1DockingTabPage
+    Public WithEvents BTN_UpdateGraph As System.Windows.Forms.Button
+    Public WithEvents TXT_MaxAxisValue As System.Windows.Forms.TextBox
+    Public WithEvents LBL_MaxAxis As System.Windows.Forms.Label
+    Public WithEvents TAB_Curve_Graph As C1.Win.C1Command.C1DockingTabPage
+    Public WithEvents GRD_Constants As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
+    Public WithEvents IMG_Equation As System.Windows.Forms.PictureBox
+    Public WithEvents TAB_Curve_ParametersAndConstants As C1.Win.C1Command.C1DockingTabPage
+    Public WithEvents TAB_Curve As C1.Win.C1Command.C1DockingTab
+    Public WithEvents LBL_Loss As System.Windows.Forms.Label
+    Public WithEvents _FRM_TabFolder_0 As System.Windows.Forms.Panel
+    Public WithEvents TAB_LossModel As C1.Win.C1Command.C1DockingTabPage
+    Public WithEvents CHK_HeatTransferSecondary As System.Windows.Forms.CheckBox
+    Public WithEvents CMB_HeatTransferSecondary As CodeBase.AFTComboBox
+    Public WithEvents TXT_Thermal_FlowRate As System.Windows.Forms.TextBox
+    Public WithEvents CMB_ThermalUnits_FlowRate As CodeBase.AFTComboBox
+    Public WithEvents TXT_Thermal_SpecificHeat As System.Windows.Forms.TextBox
+    Public WithEvents CMB_ThermalUnits_SpecificHeat As CodeBase.AFTComboBox
+    Public WithEvents TXT_Thermal_InletTemperature As System.Windows.Forms.TextBox
+    Public WithEvents CMB_ThermalUnits_InletTemperature As CodeBase.AFTComboBox
+    Public WithEvents TXT_Thermal_ControlledOutletTemperature As System.Windows.Forms.TextBox
+    Public WithEvents CMB_ThermalUnits_ControlledOutletTemperature As CodeBase.AFTComboBox
+    Public WithEvents CMB_ThermalUnits_OverallHeatTransfer As CodeBase.AFTComboBox
+    Public WithEvents TXT_Thermal_OverallHeatTransfer As System.Windows.Forms.TextBox
+    Public WithEvents CMB_ThermalUnits_HeatTransferArea As CodeBase.AFTComboBox
+    Public WithEvents TXT_Thermal_HeatTransferArea As System.Windows.Forms.TextBox
+    Public WithEvents CMB_ThermalUnits_HeatFlowIn As CodeBase.AFTComboBox
+    Public WithEvents TXT_Thermal_HeatFlowIn As System.Windows.Forms.TextBox
+    Public WithEvents CMB_HeatExchangerType As CodeBase.AFTComboBox
+    Public WithEvents LBL_Secondary As System.Windows.Forms.Label
+    Public WithEvents LBL_SecondFlowRate As System.Windows.Forms.Label
+    Public WithEvents LBL_SecondSpecificHeat As System.Windows.Forms.Label
+    Public WithEvents LBL_SecondInletTemp As System.Windows.Forms.Label
+    Public WithEvents LBL_SecondArea As System.Windows.Forms.Label
+    Public WithEvents LBL_SecondConvCoefficient As System.Windows.Forms.Label
+    Public WithEvents LBL_HeatRate As System.Windows.Forms.Label
+    Public WithEvents LBL_ControlTemp As System.Windows.Forms.Label
+    Public WithEvents LBL_ThermalModel As System.Windows.Forms.Label
+    Public WithEvents FRM_HeatTransfer As System.Windows.Forms.Panel
+    Public WithEvents BTN_HeatRateConstants As System.Windows.Forms.Button
+    Public WithEvents vsFlexGrid1 As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
+    Public WithEvents BTN_HeatRateUpdateGraph As System.Windows.Forms.Button
+    Public WithEvents TXT_HeatRateMaxAxisValue As System.Windows.Forms.TextBox
+    Public WithEvents LBL_HeatRateMaxAxis As System.Windows.Forms.Label
+End Class

@@ -1,0 +1,4 @@
+Partial Public Class MDIMenusTools
+    Inherits System.Windows.Forms.UserControl
+
+End Class

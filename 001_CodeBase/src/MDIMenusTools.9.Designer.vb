@@ -1,0 +1,74 @@
+Partial Class MDIMenusTools
+    Inherits System.Windows.Forms.UserControl
+
+    Friend WithEvents tb_Arrange_RotateIconLeft As C1.Win.C1Command.C1CommandMenu
+    Friend WithEvents tb_Arrange_RotateSelectionRightlink As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents tb_Arrange_RotateSelectionRight As C1.Win.C1Command.C1CommandMenu
+    Friend WithEvents tb_Arrange_RotateSelectionLeftlink As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents tb_Arrange_RotateSelectionLeft As C1.Win.C1Command.C1CommandMenu
+    Friend WithEvents tb_Arrange_Alignlink As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents tb_Arrange_Align As C1.Win.C1Command.C1ContextMenu
+    Friend WithEvents tb_Arrange_Nudge As C1.Win.C1Command.C1ContextMenu
+    Friend WithEvents tb_Arrange_SnaptoGridlink As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents tb_Arrange_SnaptoGrid As C1.Win.C1Command.C1CommandMenu
+    Friend WithEvents tb_Arrange_ShowGridlink As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents tb_Arrange_ShowGrid As C1.Win.C1Command.C1CommandMenu
+    Friend WithEvents tb_Arrange_Orthogonallink As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents tb_Arrange_Orthogonal As C1.Win.C1Command.C1CommandMenu
+    Friend WithEvents tb_Arrange_OrthogonalizeSelectedlink As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents tb_Arrange_OrthogonalizeSelected As C1.Win.C1Command.C1CommandMenu
+    Friend WithEvents tb_Arrange_FlipVertexlink As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents tb_Arrange_FlipVertex As C1.Win.C1Command.C1CommandMenu
+    Friend WithEvents tb_Arrange_ScaleFlipWorkspacelink As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents tb_Arrange_ScaleFlipWorkspace As C1.Win.C1Command.C1CommandMenu
+
+    Friend WithEvents tb_Arrange_SetLocationsToParentlink As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents tb_Arrange_SetLocationsToParent As C1.Win.C1Command.C1CommandMenu
+    Friend WithEvents tb_Arrange_ResetLabelslink As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents tb_Arrange_ResetLabels As C1.Win.C1Command.C1CommandMenu
+    Friend WithEvents TB_ARRANGE_SEGMENTPIPE_ADDREMOVElink As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents TB_ARRANGE_SEGMENTPIPE_ADDREMOVE As C1.Win.C1Command.C1ContextMenu
+    Friend WithEvents tb_Arrange_locklink As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents tb_Arrange_lock As C1.Win.C1Command.C1CommandMenu
+    Friend WithEvents tb_Arrange_ReverseDirectionlink As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents tb_Arrange_ReverseDirection As C1.Win.C1Command.C1CommandMenu
+    Friend WithEvents ts_sm_Arrange_Primary_Windows As C1.Win.C1Command.C1ContextMenu
+    Friend WithEvents TB_WindowResetlink As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents TB_WindowVert2Link As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents TB_WindowVert2 As C1.Win.C1Command.C1Command
+    Friend WithEvents TB_WindowVert3 As C1.Win.C1Command.C1Command
+    Friend WithEvents TB_ARRANGE_PRIMARY_SAVEWINDOWPOSITIONSONEXIT As C1.Win.C1Command.C1CommandMenu
+    Friend WithEvents ts_sm_Arrange_Objects As C1.Win.C1Command.C1ContextMenu
+
+    Friend WithEvents TB_ARRANGE_ALIGN_BOTHlink As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents TB_ARRANGE_ALIGN_BOTH As C1.Win.C1Command.C1ContextMenu
+    Friend WithEvents TB_ARRANGE_ALIGN_JUNCTIONSlink As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents TB_ARRANGE_ALIGN_JUNCTIONS As C1.Win.C1Command.C1ContextMenu
+    Friend WithEvents TB_ARRANGE_ALIGN_PIPESlink As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents TB_ARRANGE_ALIGN_PIPES As C1.Win.C1Command.C1ContextMenu
+    Friend WithEvents ts_Arrange_Align_Both As C1.Win.C1Command.C1ContextMenu
+    Friend WithEvents TB_ARRANGE_ALIGN_BOTH_leftlink As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents TB_ARRANGE_ALIGN_BOTH_left As C1.Win.C1Command.C1CommandMenu
+    Friend WithEvents TB_ARRANGE_ALIGN_BOTH_Centerlink As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents TB_ARRANGE_ALIGN_BOTH_Center As C1.Win.C1Command.C1CommandMenu
+    Friend WithEvents TB_ARRANGE_ALIGN_BOTH_rightlink As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents TB_ARRANGE_ALIGN_BOTH_right As C1.Win.C1Command.C1CommandMenu
+    Friend WithEvents TB_ARRANGE_ALIGN_BOTH_Toplink As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents TB_ARRANGE_ALIGN_BOTH_Top As C1.Win.C1Command.C1CommandMenu
+    Friend WithEvents TB_ARRANGE_ALIGN_BOTH_Middlelink As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents TB_ARRANGE_ALIGN_BOTH_Middle As C1.Win.C1Command.C1CommandMenu
+    Friend WithEvents TB_ARRANGE_ALIGN_BOTH_Bottomlink As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents TB_ARRANGE_ALIGN_BOTH_Bottom As C1.Win.C1Command.C1CommandMenu
+    Friend WithEvents ts_Arrange_Align_Junctions As C1.Win.C1Command.C1ContextMenu
+    Friend WithEvents TB_ARRANGE_ALIGN_JUNCTIONS_Leftlink As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents TB_ARRANGE_ALIGN_JUNCTIONS_Left As C1.Win.C1Command.C1CommandMenu
+    Friend WithEvents TB_ARRANGE_ALIGN_JUNCTIONS_Centerlink As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents TB_ARRANGE_ALIGN_JUNCTIONS_Center As C1.Win.C1Command.C1CommandMenu
+    Friend WithEvents TB_ARRANGE_ALIGN_JUNCTIONS_Rightlink As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents TB_ARRANGE_ALIGN_JUNCTIONS_Right As C1.Win.C1Command.C1CommandMenu
+    Friend WithEvents TB_ARRANGE_ALIGN_JUNCTIONS_Toplink As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents TB_ARRANGE_ALIGN_JUNCTIONS_Top As C1.Win.C1Command.C1CommandMenu
+    Friend WithEvents TB_ARRANGE_ALIGN_JUNCTIONS_Middlelink As C1.Win.C1Command.C1CommandLink
+    Friend WithEvents TB_ARRANGE_ALIGN_JUNCTIONS_Middle As C1.Win.C1Command.C1CommandMenu
+    Friend WithEvents TB_ARRANGE_ALIGN_JUNCTIONS_Bottomlink As C1.Win.C1Command.C1CommandLink
+End Class

@@ -1,0 +1,4 @@
+Partial Friend Class OrificeForm
+    Inherits System.Windows.Forms.Form
+
+End Class

@@ -1,0 +1,62 @@
+Imports System.IO.File
+Imports DevExpress
+Imports DevExpress.Spreadsheet
+Imports C1.Win.C1Command
+Imports DevExpress.XtraEditors
+
+Imports System.Management
+
+Partial Module PRIMARY
+
+	Public Sub EnableMenuToolbarItemsForRenumber(ByRef EnableAction As Boolean)
+
+		' Only False turns the items back on; True leaves them as they are, so this sub never
+		' disables anything.
+		If Not EnableAction Then
+			FORMMenus.tb_File.Enabled = True
+			FORMMenus.tb_File_save.Enabled = True
+			FORMMenus.tb_File_saveas.Enabled = True
+			FORMMenus.tb_File_exit.Enabled = True
+			FORMMenus.tb_View_Zoom.Enabled = True
+			FORMMenus.tb_View_Zoom25.Enabled = True
+			FORMMenus.tb_View_Zoom50.Enabled = True
+			FORMMenus.tb_View_Zoom75.Enabled = True
+			FORMMenus.tb_View_ZoomCustom.Enabled = True
+			FORMMenus.tb_View_ZoomIn.Enabled = True
+			FORMMenus.tb_View_ZoomOut.Enabled = True
+			FORMMenus.tb_View_ZoomNormal.Enabled = True
+			FORMMenus.tb_View_Find.Enabled = True
+			FORMMenus.tb_View_Last.Enabled = True
+			FORMMenus.tb_View_Bookmark.Enabled = True
+			FORMMenus.TB_VIEW_BOOKMARK_DELETE.Enabled = True
+			FORMMenus.TB_VIEW_BOOKMARK_DELETEALL.Enabled = True
+			FORMMenus.TB_VIEW_BOOKMARK_NEXT.Enabled = True
+			FORMMenus.TB_VIEW_BOOKMARK_PREVIOUS.Enabled = True
+			FORMMenus.TB_VIEW_BOOKMARK_SET.Enabled = True
+		End If
+
+	End Sub
+
+	''' <summary>
+	''' Maps 1 workspace, 2 input, 3 output, 4 graphs and 5 visual report; any other index,
+	''' including 0, leaves AForm as passed in.
+	''' </summary>
+	Public Sub GetPrimaryForm(ByVal PrimaryWindow As Integer, ByRef AForm As System.Windows.Forms.Form)
+		Select Case PrimaryWindow
+			Case 1
+				AForm = FORMWorkspace
+			Case 2
+				AForm = FORMInput
+			Case 3
+				AForm = FORMOutput
+			Case 4
+				AForm = FormGraphTabber
+			Case 5
+				AForm = FORMVisual
+		End Select
+	End Sub
+
+	Public Sub vc(ByVal o As Object, ByVal e As System.EventArgs)
+	End Sub
+
+End Module

@@ -1,0 +1,712 @@
+Partial Class PipeForm
+	Inherits System.Windows.Forms.Form
+#Region "Windows Form Designer generated code "
+	<System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponentPart3()
+		Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(PipeForm))
+		Me.LBL_InternalInsulation.Text = resources.GetString("LBL_InternalInsulation.Text")
+		Me.LBL_InternalInsulation.Visible = False
+		Me.LBL_ConvectionCoefficient.BackColor = System.Drawing.Color.Transparent
+		Me.LBL_ConvectionCoefficient.Cursor = System.Windows.Forms.Cursors.Default
+		Me.LBL_ConvectionCoefficient.ForeColor = System.Drawing.SystemColors.ControlText
+		Me.LBL_ConvectionCoefficient.Location = New System.Drawing.Point(379, 20)
+		Me.LBL_ConvectionCoefficient.Name = "LBL_ConvectionCoefficient"
+		Me.LBL_ConvectionCoefficient.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.LBL_ConvectionCoefficient.Size = New System.Drawing.Size(162, 14)
+		Me.LBL_ConvectionCoefficient.TabIndex = 74
+		Me.LBL_ConvectionCoefficient.Text = "&Convection Coefficent Units:"
+		Me.LBL_AmbientTemperature.BackColor = System.Drawing.Color.Transparent
+		Me.LBL_AmbientTemperature.Cursor = System.Windows.Forms.Cursors.Default
+		Me.LBL_AmbientTemperature.ForeColor = System.Drawing.SystemColors.ControlText
+		Me.LBL_AmbientTemperature.Location = New System.Drawing.Point(16, 43)
+		Me.LBL_AmbientTemperature.Name = "LBL_AmbientTemperature"
+		Me.LBL_AmbientTemperature.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.LBL_AmbientTemperature.Size = New System.Drawing.Size(125, 14)
+		Me.LBL_AmbientTemperature.TabIndex = 57
+		Me.LBL_AmbientTemperature.Text = "Amb&ient Temperature:"
+		Me.LBL_HeatTransferModel.BackColor = System.Drawing.SystemColors.Control
+		Me.LBL_HeatTransferModel.Cursor = System.Windows.Forms.Cursors.Default
+		Me.LBL_HeatTransferModel.ForeColor = System.Drawing.SystemColors.ControlText
+		Me.LBL_HeatTransferModel.Location = New System.Drawing.Point(16, 20)
+		Me.LBL_HeatTransferModel.Name = "LBL_HeatTransferModel"
+		Me.LBL_HeatTransferModel.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.LBL_HeatTransferModel.Size = New System.Drawing.Size(118, 14)
+		Me.LBL_HeatTransferModel.TabIndex = 55
+		Me.LBL_HeatTransferModel.Text = "Heat Transfer Model:"
+		Me.LBL_Conductivity.BackColor = System.Drawing.Color.Transparent
+		Me.LBL_Conductivity.Cursor = System.Windows.Forms.Cursors.Default
+		Me.LBL_Conductivity.ForeColor = System.Drawing.SystemColors.ControlText
+		Me.LBL_Conductivity.Location = New System.Drawing.Point(379, 43)
+		Me.LBL_Conductivity.Name = "LBL_Conductivity"
+		Me.LBL_Conductivity.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.LBL_Conductivity.Size = New System.Drawing.Size(102, 14)
+		Me.LBL_Conductivity.TabIndex = 76
+		Me.LBL_Conductivity.Text = "Conductivity Units:"
+		Me.LBL_Resistance.BackColor = System.Drawing.SystemColors.Control
+		Me.LBL_Resistance.Cursor = System.Windows.Forms.Cursors.Default
+		Me.LBL_Resistance.ForeColor = System.Drawing.SystemColors.ControlText
+		Me.LBL_Resistance.Location = New System.Drawing.Point(16, 66)
+		Me.LBL_Resistance.Name = "LBL_Resistance"
+		Me.LBL_Resistance.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.LBL_Resistance.Size = New System.Drawing.Size(118, 14)
+		Me.LBL_Resistance.TabIndex = 60
+		Me.LBL_Resistance.Text = "Resistance Geometry:"
+		Me.LBL_Thickness.BackColor = System.Drawing.Color.Transparent
+		Me.LBL_Thickness.Cursor = System.Windows.Forms.Cursors.Default
+		Me.LBL_Thickness.ForeColor = System.Drawing.SystemColors.ControlText
+		Me.LBL_Thickness.Location = New System.Drawing.Point(379, 66)
+		Me.LBL_Thickness.Name = "LBL_Thickness"
+		Me.LBL_Thickness.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.LBL_Thickness.Size = New System.Drawing.Size(102, 14)
+		Me.LBL_Thickness.TabIndex = 78
+		Me.LBL_Thickness.Text = "Thickness Units:"
+		Me.LBL_NumInsulations.BackColor = System.Drawing.SystemColors.Control
+		Me.LBL_NumInsulations.Cursor = System.Windows.Forms.Cursors.Default
+		Me.LBL_NumInsulations.Enabled = False
+		Me.LBL_NumInsulations.ForeColor = System.Drawing.SystemColors.ControlText
+		Me.LBL_NumInsulations.Location = New System.Drawing.Point(16, 87)
+		Me.LBL_NumInsulations.Name = "LBL_NumInsulations"
+		Me.LBL_NumInsulations.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.LBL_NumInsulations.Size = New System.Drawing.Size(143, 14)
+		Me.LBL_NumInsulations.TabIndex = 62
+		Me.LBL_NumInsulations.Text = "Number of Insulation Layers:"
+		Me.TXT_HTAreaRatio.AcceptsReturn = True
+		Me.TXT_HTAreaRatio.BackColor = System.Drawing.SystemColors.Window
+		Me.TXT_HTAreaRatio.Cursor = System.Windows.Forms.Cursors.IBeam
+		Me.TXT_HTAreaRatio.ForeColor = System.Drawing.SystemColors.WindowText
+		Me.TXT_HTAreaRatio.Location = New System.Drawing.Point(300, 116)
+		Me.TXT_HTAreaRatio.MaxLength = 0
+		Me.TXT_HTAreaRatio.Name = "TXT_HTAreaRatio"
+		Me.TXT_HTAreaRatio.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.TXT_HTAreaRatio.Size = New System.Drawing.Size(54, 20)
+		Me.TXT_HTAreaRatio.TabIndex = 195
+		Me.LBL_HTAreaRatio.BackColor = System.Drawing.SystemColors.Control
+		Me.LBL_HTAreaRatio.Cursor = System.Windows.Forms.Cursors.Default
+		Me.LBL_HTAreaRatio.ForeColor = System.Drawing.SystemColors.ControlText
+		Me.LBL_HTAreaRatio.Location = New System.Drawing.Point(35, 120)
+		Me.LBL_HTAreaRatio.Name = "LBL_HTAreaRatio"
+		Me.LBL_HTAreaRatio.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.LBL_HTAreaRatio.Size = New System.Drawing.Size(269, 14)
+		Me.LBL_HTAreaRatio.TabIndex = 196
+		Me.LBL_HTAreaRatio.Text = "&Ratio of Heat Transfer Perimeter to Wetted Perimeter:"
+		Me.TAB_FluidProperties.BackColor = System.Drawing.SystemColors.Control
+		Me.TAB_FluidProperties.Controls.Add(Me._FRM_TabFolder_3)
+		Me.TAB_FluidProperties.Location = New System.Drawing.Point(2, 25)
+		Me.TAB_FluidProperties.Name = "TAB_FluidProperties"
+		Me.TAB_FluidProperties.Size = New System.Drawing.Size(771, 368)
+		Me.TAB_FluidProperties.TabIndex = 3
+		Me.TAB_FluidProperties.Text = "  Fl&uid Properties  "
+		Me._FRM_TabFolder_3.BackColor = System.Drawing.SystemColors.Control
+		Me._FRM_TabFolder_3.Controls.Add(Me.BTN_InfoVolBalance)
+		Me._FRM_TabFolder_3.Controls.Add(Me.LBL_FluidPropInfo)
+		Me._FRM_TabFolder_3.Controls.Add(Me.TXT_ViscosityData)
+		Me._FRM_TabFolder_3.Controls.Add(Me.BTN_FluidProperties)
+		Me._FRM_TabFolder_3.Controls.Add(Me.GRD_Fluid)
+		Me._FRM_TabFolder_3.Cursor = System.Windows.Forms.Cursors.Default
+		Me._FRM_TabFolder_3.Dock = System.Windows.Forms.DockStyle.Fill
+		Me._FRM_TabFolder_3.ForeColor = System.Drawing.SystemColors.ControlText
+		Me._FRM_TabFolder_3.Location = New System.Drawing.Point(0, 0)
+		Me._FRM_TabFolder_3.Name = "_FRM_TabFolder_3"
+		Me._FRM_TabFolder_3.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me._FRM_TabFolder_3.Size = New System.Drawing.Size(771, 368)
+		Me._FRM_TabFolder_3.TabIndex = 83
+		Me._FRM_TabFolder_3.Text = "Frame1"
+		Me.BTN_InfoVolBalance.Font = New System.Drawing.Font("Microsoft Sans Serif", 6.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+		Me.BTN_InfoVolBalance.Location = New System.Drawing.Point(520, 313)
+		Me.BTN_InfoVolBalance.Name = "BTN_InfoVolBalance"
+		Me.BTN_InfoVolBalance.Size = New System.Drawing.Size(20, 20)
+		Me.BTN_InfoVolBalance.TabIndex = 88
+		Me.BTN_InfoVolBalance.Text = "?"
+		Me.BTN_InfoVolBalance.UseVisualStyleBackColor = True
+		Me.LBL_FluidPropInfo.ForeColor = System.Drawing.Color.Blue
+		Me.LBL_FluidPropInfo.Location = New System.Drawing.Point(19, 313)
+		Me.LBL_FluidPropInfo.Name = "LBL_FluidPropInfo"
+		Me.LBL_FluidPropInfo.Size = New System.Drawing.Size(495, 31)
+		Me.LBL_FluidPropInfo.TabIndex = 87
+		Me.LBL_FluidPropInfo.Text = "When using variable fluid properties caused by moving interfaces between fluids o" & _
+			"f different density a volume balance junction at the interface should be include" & _
+			"d."
+		Me.TXT_ViscosityData.AcceptsReturn = True
+		Me.TXT_ViscosityData.BackColor = System.Drawing.SystemColors.Control
+		Me.TXT_ViscosityData.BorderStyle = System.Windows.Forms.BorderStyle.None
+		Me.TXT_ViscosityData.Cursor = System.Windows.Forms.Cursors.IBeam
+		Me.TXT_ViscosityData.ForeColor = System.Drawing.SystemColors.WindowText
+		Me.TXT_ViscosityData.Location = New System.Drawing.Point(18, 180)
+		Me.TXT_ViscosityData.MaxLength = 0
+		Me.TXT_ViscosityData.Multiline = True
+		Me.TXT_ViscosityData.Name = "TXT_ViscosityData"
+		Me.TXT_ViscosityData.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.TXT_ViscosityData.Size = New System.Drawing.Size(416, 82)
+		Me.TXT_ViscosityData.TabIndex = 86
+		Me.BTN_FluidProperties.BackColor = System.Drawing.SystemColors.Control
+		Me.BTN_FluidProperties.Cursor = System.Windows.Forms.Cursors.Default
+		Me.BTN_FluidProperties.ForeColor = System.Drawing.SystemColors.ControlText
+		Me.BTN_FluidProperties.Location = New System.Drawing.Point(17, 20)
+		Me.BTN_FluidProperties.Name = "BTN_FluidProperties"
+		Me.BTN_FluidProperties.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.BTN_FluidProperties.Size = New System.Drawing.Size(117, 21)
+		Me.BTN_FluidProperties.TabIndex = 84
+		Me.BTN_FluidProperties.Text = "Flui&d Properties..."
+		Me.BTN_FluidProperties.UseVisualStyleBackColor = False
+		Me.GRD_Fluid.Cols = 3
+		Me.GRD_Fluid.ColumnInfo = "3,1,0,0,0,95,Columns:"
+		Me.GRD_Fluid.ExtendLastCol = True
+		Me.GRD_Fluid.FixedRows = 0
+		Me.GRD_Fluid.GridColorFixed = System.Drawing.SystemColors.ControlDark
+		Me.GRD_Fluid.HighLight = C1.Win.C1FlexGrid.HighLightEnum.Never
+		Me.GRD_Fluid.Location = New System.Drawing.Point(17, 48)
+		Me.GRD_Fluid.Name = "GRD_Fluid"
+		Me.GRD_Fluid.NodeClosedPicture = Nothing
+		Me.GRD_Fluid.NodeOpenPicture = Nothing
+		Me.GRD_Fluid.OutlineCol = -1
+		Me.GRD_Fluid.ShowSortPosition = C1.Win.C1FlexGrid.ShowSortPositionEnum.None
+		Me.GRD_Fluid.Size = New System.Drawing.Size(434, 125)
+		Me.GRD_Fluid.TabIndex = 85
+		Me.GRD_Fluid.TreeColor = System.Drawing.Color.DarkGray
+		Me.TAB_DesignAlerts.BackColor = System.Drawing.SystemColors.Control
+		Me.TAB_DesignAlerts.Controls.Add(Me._FRM_TabFolder_4)
+		Me.TAB_DesignAlerts.Location = New System.Drawing.Point(2, 25)
+		Me.TAB_DesignAlerts.Name = "TAB_DesignAlerts"
+		Me.TAB_DesignAlerts.Size = New System.Drawing.Size(771, 368)
+		Me.TAB_DesignAlerts.TabIndex = 4
+		Me.TAB_DesignAlerts.Text = "  Desi&gn Alerts  "
+		Me._FRM_TabFolder_4.BackColor = System.Drawing.SystemColors.Control
+		Me._FRM_TabFolder_4.Controls.Add(Me.Label3)
+		Me._FRM_TabFolder_4.Controls.Add(Me.BTN_DAInvert)
+		Me._FRM_TabFolder_4.Controls.Add(Me.BTN_DAAll)
+		Me._FRM_TabFolder_4.Controls.Add(Me.BTN_DANone)
+		Me._FRM_TabFolder_4.Controls.Add(Me.BTN_DAManager)
+		Me._FRM_TabFolder_4.Controls.Add(Me.LST_DesignAlerts)
+		Me._FRM_TabFolder_4.Cursor = System.Windows.Forms.Cursors.Default
+		Me._FRM_TabFolder_4.Dock = System.Windows.Forms.DockStyle.Fill
+		Me._FRM_TabFolder_4.ForeColor = System.Drawing.SystemColors.ControlText
+		Me._FRM_TabFolder_4.Location = New System.Drawing.Point(0, 0)
+		Me._FRM_TabFolder_4.Name = "_FRM_TabFolder_4"
+		Me._FRM_TabFolder_4.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me._FRM_TabFolder_4.Size = New System.Drawing.Size(771, 368)
+		Me._FRM_TabFolder_4.TabIndex = 87
+		Me._FRM_TabFolder_4.Text = "Frame1"
+		Me.Label3.BackColor = System.Drawing.SystemColors.Control
+		Me.Label3.Cursor = System.Windows.Forms.Cursors.Default
+		Me.Label3.ForeColor = System.Drawing.SystemColors.ControlText
+		Me.Label3.Location = New System.Drawing.Point(26, 16)
+		Me.Label3.Name = "Label3"
+		Me.Label3.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.Label3.Size = New System.Drawing.Size(185, 14)
+		Me.Label3.TabIndex = 180
+		Me.Label3.Text = "D&efined Design Alerts:"
+		Me.BTN_DAInvert.BackColor = System.Drawing.SystemColors.Control
+		Me.BTN_DAInvert.Cursor = System.Windows.Forms.Cursors.Default
+		Me.BTN_DAInvert.ForeColor = System.Drawing.SystemColors.ControlText
+		Me.BTN_DAInvert.Location = New System.Drawing.Point(110, 191)
+		Me.BTN_DAInvert.Name = "BTN_DAInvert"
+		Me.BTN_DAInvert.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.BTN_DAInvert.Size = New System.Drawing.Size(48, 21)
+		Me.BTN_DAInvert.TabIndex = 177
+		Me.BTN_DAInvert.Text = "Invert"
+		Me.BTN_DAInvert.UseVisualStyleBackColor = False
+		Me.BTN_DAAll.BackColor = System.Drawing.SystemColors.Control
+		Me.BTN_DAAll.Cursor = System.Windows.Forms.Cursors.Default
+		Me.BTN_DAAll.ForeColor = System.Drawing.SystemColors.ControlText
+		Me.BTN_DAAll.Location = New System.Drawing.Point(28, 191)
+		Me.BTN_DAAll.Name = "BTN_DAAll"
+		Me.BTN_DAAll.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.BTN_DAAll.Size = New System.Drawing.Size(41, 21)
+		Me.BTN_DAAll.TabIndex = 175
+		Me.BTN_DAAll.Text = "All"
+		Me.BTN_DAAll.UseVisualStyleBackColor = False
+		Me.BTN_DANone.BackColor = System.Drawing.SystemColors.Control
+		Me.BTN_DANone.Cursor = System.Windows.Forms.Cursors.Default
+		Me.BTN_DANone.ForeColor = System.Drawing.SystemColors.ControlText
+		Me.BTN_DANone.Location = New System.Drawing.Point(69, 191)
+		Me.BTN_DANone.Name = "BTN_DANone"
+		Me.BTN_DANone.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.BTN_DANone.Size = New System.Drawing.Size(41, 21)
+		Me.BTN_DANone.TabIndex = 176
+		Me.BTN_DANone.Text = "None"
+		Me.BTN_DANone.UseVisualStyleBackColor = False
+		Me.BTN_DAManager.BackColor = System.Drawing.SystemColors.Control
+		Me.BTN_DAManager.Cursor = System.Windows.Forms.Cursors.Default
+		Me.BTN_DAManager.ForeColor = System.Drawing.SystemColors.ControlText
+		Me.BTN_DAManager.Location = New System.Drawing.Point(342, 191)
+		Me.BTN_DAManager.Name = "BTN_DAManager"
+		Me.BTN_DAManager.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.BTN_DAManager.Size = New System.Drawing.Size(134, 21)
+		Me.BTN_DAManager.TabIndex = 179
+		Me.BTN_DAManager.Text = "Design Alert &Manager..."
+		Me.BTN_DAManager.UseVisualStyleBackColor = False
+		Me.LST_DesignAlerts.BackColor = System.Drawing.SystemColors.Window
+		Me.LST_DesignAlerts.CheckOnClick = True
+		Me.LST_DesignAlerts.Cursor = System.Windows.Forms.Cursors.Default
+		Me.LST_DesignAlerts.ForeColor = System.Drawing.SystemColors.WindowText
+		Me.LST_DesignAlerts.HorizontalScrollbar = True
+		Me.LST_DesignAlerts.Location = New System.Drawing.Point(28, 33)
+		Me.LST_DesignAlerts.Name = "LST_DesignAlerts"
+		Me.LST_DesignAlerts.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.LST_DesignAlerts.SelectedIndexLast = 0
+		Me.LST_DesignAlerts.Size = New System.Drawing.Size(448, 154)
+		Me.LST_DesignAlerts.TabIndex = 174
+		Me.TAB_Optional.BackColor = System.Drawing.SystemColors.Control
+		Me.TAB_Optional.Controls.Add(Me._FRM_TabFolder_5)
+		Me.TAB_Optional.Location = New System.Drawing.Point(2, 25)
+		Me.TAB_Optional.Name = "TAB_Optional"
+		Me.TAB_Optional.Size = New System.Drawing.Size(771, 368)
+		Me.TAB_Optional.TabIndex = 5
+		Me.TAB_Optional.Text = "  O&ptional  "
+		Me._FRM_TabFolder_5.BackColor = System.Drawing.SystemColors.Control
+		Me._FRM_TabFolder_5.Controls.Add(Me.FRM_RefPressure)
+		Me._FRM_TabFolder_5.Controls.Add(Me.CHK_PartiallyFull)
+		Me._FRM_TabFolder_5.Controls.Add(Me.FRM_PartiallyFull)
+		Me._FRM_TabFolder_5.Controls.Add(Me.CHK_UsePipeElev)
+		Me._FRM_TabFolder_5.Controls.Add(Me.FRM_PipeElev)
+		Me._FRM_TabFolder_5.Controls.Add(Me.FRM_ParallelPipes)
+		Me._FRM_TabFolder_5.Controls.Add(Me.FRM_SizeColor)
+		Me._FRM_TabFolder_5.Controls.Add(Me.FRM_InitialFlow)
+		Me._FRM_TabFolder_5.Controls.Add(Me.FRM_SpecialCondition)
+		Me._FRM_TabFolder_5.Controls.Add(Me.FRM_Design)
+		Me._FRM_TabFolder_5.Controls.Add(Me.FRM_Display)
+		Me._FRM_TabFolder_5.Controls.Add(Me.FRM_SpecialLoss)
+		Me._FRM_TabFolder_5.Cursor = System.Windows.Forms.Cursors.Default
+		Me._FRM_TabFolder_5.Dock = System.Windows.Forms.DockStyle.Fill
+		Me._FRM_TabFolder_5.ForeColor = System.Drawing.SystemColors.ControlText
+		Me._FRM_TabFolder_5.Location = New System.Drawing.Point(0, 0)
+		Me._FRM_TabFolder_5.Name = "_FRM_TabFolder_5"
+		Me._FRM_TabFolder_5.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me._FRM_TabFolder_5.Size = New System.Drawing.Size(771, 368)
+		Me._FRM_TabFolder_5.TabIndex = 98
+		Me._FRM_TabFolder_5.Text = "Frame1"
+		Me.FRM_RefPressure.Controls.Add(Me.CMB_RefPressureUpDown)
+		Me.FRM_RefPressure.Controls.Add(Me.OPT_RefPressure_Pressure)
+		Me.FRM_RefPressure.Controls.Add(Me.OPT_RefPressure_Head)
+		Me.FRM_RefPressure.Controls.Add(Me.CMB_RefPressureUnits)
+		Me.FRM_RefPressure.Controls.Add(Me.TXT_RefPressure)
+		Me.FRM_RefPressure.Location = New System.Drawing.Point(601, 88)
+		Me.FRM_RefPressure.Name = "FRM_RefPressure"
+		Me.FRM_RefPressure.Size = New System.Drawing.Size(274, 65)
+		Me.FRM_RefPressure.TabIndex = 226
+		Me.FRM_RefPressure.TabStop = False
+		Me.FRM_RefPressure.Text = "Stagnant Region Steady-State Pressure"
+		Me.FRM_RefPressure.Visible = False
+		Me.CMB_RefPressureUpDown.BackColor = System.Drawing.SystemColors.Window
+		Me.CMB_RefPressureUpDown.Cursor = System.Windows.Forms.Cursors.Default
+		Me.CMB_RefPressureUpDown.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+		Me.CMB_RefPressureUpDown.ForeColor = System.Drawing.SystemColors.WindowText
+		Me.CMB_RefPressureUpDown.Location = New System.Drawing.Point(175, 34)
+		Me.CMB_RefPressureUpDown.Name = "CMB_RefPressureUpDown"
+		Me.CMB_RefPressureUpDown.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.CMB_RefPressureUpDown.Size = New System.Drawing.Size(87, 21)
+		Me.CMB_RefPressureUpDown.TabIndex = 129
+		Me.OPT_RefPressure_Pressure.BackColor = System.Drawing.SystemColors.Control
+		Me.OPT_RefPressure_Pressure.Cursor = System.Windows.Forms.Cursors.Default
+		Me.OPT_RefPressure_Pressure.ForeColor = System.Drawing.SystemColors.ControlText
+		Me.OPT_RefPressure_Pressure.Location = New System.Drawing.Point(105, 14)
+		Me.OPT_RefPressure_Pressure.Name = "OPT_RefPressure_Pressure"
+		Me.OPT_RefPressure_Pressure.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.OPT_RefPressure_Pressure.Size = New System.Drawing.Size(73, 18)
+		Me.OPT_RefPressure_Pressure.TabIndex = 128
+		Me.OPT_RefPressure_Pressure.TabStop = True
+		Me.OPT_RefPressure_Pressure.Tag = "1"
+		Me.OPT_RefPressure_Pressure.Text = "Pressu&re"
+		Me.OPT_RefPressure_Pressure.UseVisualStyleBackColor = False
+		Me.OPT_RefPressure_Head.BackColor = System.Drawing.SystemColors.Control
+		Me.OPT_RefPressure_Head.Cursor = System.Windows.Forms.Cursors.Default
+		Me.OPT_RefPressure_Head.ForeColor = System.Drawing.SystemColors.ControlText
+		Me.OPT_RefPressure_Head.Location = New System.Drawing.Point(14, 14)
+		Me.OPT_RefPressure_Head.Name = "OPT_RefPressure_Head"
+		Me.OPT_RefPressure_Head.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.OPT_RefPressure_Head.Size = New System.Drawing.Size(82, 18)
+		Me.OPT_RefPressure_Head.TabIndex = 127
+		Me.OPT_RefPressure_Head.TabStop = True
+		Me.OPT_RefPressure_Head.Tag = "0"
+		Me.OPT_RefPressure_Head.Text = "Hea&d (HGL)"
+		Me.OPT_RefPressure_Head.UseVisualStyleBackColor = False
+		Me.CMB_RefPressureUnits.BackColor = System.Drawing.SystemColors.Window
+		Me.CMB_RefPressureUnits.Cursor = System.Windows.Forms.Cursors.Default
+		Me.CMB_RefPressureUnits.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+		Me.CMB_RefPressureUnits.ForeColor = System.Drawing.SystemColors.WindowText
+		Me.CMB_RefPressureUnits.Location = New System.Drawing.Point(68, 34)
+		Me.CMB_RefPressureUnits.Name = "CMB_RefPressureUnits"
+		Me.CMB_RefPressureUnits.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.CMB_RefPressureUnits.Size = New System.Drawing.Size(101, 21)
+		Me.CMB_RefPressureUnits.TabIndex = 104
+		Me.TXT_RefPressure.AcceptsReturn = True
+		Me.TXT_RefPressure.BackColor = System.Drawing.SystemColors.Window
+		Me.TXT_RefPressure.Cursor = System.Windows.Forms.Cursors.IBeam
+		Me.TXT_RefPressure.ForeColor = System.Drawing.SystemColors.WindowText
+		Me.TXT_RefPressure.Location = New System.Drawing.Point(10, 35)
+		Me.TXT_RefPressure.MaxLength = 0
+		Me.TXT_RefPressure.Name = "TXT_RefPressure"
+		Me.TXT_RefPressure.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.TXT_RefPressure.Size = New System.Drawing.Size(51, 20)
+		Me.TXT_RefPressure.TabIndex = 103
+		Me.CHK_PartiallyFull.BackColor = System.Drawing.SystemColors.Control
+		Me.CHK_PartiallyFull.Cursor = System.Windows.Forms.Cursors.Default
+		Me.CHK_PartiallyFull.ForeColor = System.Drawing.SystemColors.ControlText
+		Me.CHK_PartiallyFull.Location = New System.Drawing.Point(308, 87)
+		Me.CHK_PartiallyFull.Name = "CHK_PartiallyFull"
+		Me.CHK_PartiallyFull.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.CHK_PartiallyFull.Size = New System.Drawing.Size(209, 18)
+		Me.CHK_PartiallyFull.TabIndex = 224
+		Me.CHK_PartiallyFull.Text = "Pipe Can Be Partially Full Along Length"
+		Me.CHK_PartiallyFull.UseVisualStyleBackColor = False
+		Me.FRM_PartiallyFull.BackColor = System.Drawing.SystemColors.Control
+		Me.FRM_PartiallyFull.Controls.Add(Me.TXT_PartiallyFull)
+		Me.FRM_PartiallyFull.Controls.Add(Me.LBL_PartiallyFullExplanation)
+		Me.FRM_PartiallyFull.Controls.Add(Me.LBL_PartiallyFull)
+		Me.FRM_PartiallyFull.ForeColor = System.Drawing.SystemColors.ControlText
+		Me.FRM_PartiallyFull.Location = New System.Drawing.Point(301, 88)
+		Me.FRM_PartiallyFull.Name = "FRM_PartiallyFull"
+		Me.FRM_PartiallyFull.Padding = New System.Windows.Forms.Padding(0)
+		Me.FRM_PartiallyFull.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.FRM_PartiallyFull.Size = New System.Drawing.Size(290, 50)
+		Me.FRM_PartiallyFull.TabIndex = 225
+		Me.FRM_PartiallyFull.TabStop = False
+		Me.TXT_PartiallyFull.AcceptsReturn = True
+		Me.TXT_PartiallyFull.BackColor = System.Drawing.SystemColors.Window
+		Me.TXT_PartiallyFull.Cursor = System.Windows.Forms.Cursors.IBeam
+		Me.TXT_PartiallyFull.ForeColor = System.Drawing.SystemColors.WindowText
+		Me.TXT_PartiallyFull.Location = New System.Drawing.Point(120, 19)
+		Me.TXT_PartiallyFull.MaxLength = 0
+		Me.TXT_PartiallyFull.Name = "TXT_PartiallyFull"
+		Me.TXT_PartiallyFull.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.TXT_PartiallyFull.Size = New System.Drawing.Size(45, 20)
+		Me.TXT_PartiallyFull.TabIndex = 226
+		Me.LBL_PartiallyFullExplanation.BackColor = System.Drawing.Color.Transparent
+		Me.LBL_PartiallyFullExplanation.Cursor = System.Windows.Forms.Cursors.Default
+		Me.LBL_PartiallyFullExplanation.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(192, Byte), Integer))
+		Me.LBL_PartiallyFullExplanation.Location = New System.Drawing.Point(174, 16)
+		Me.LBL_PartiallyFullExplanation.Name = "LBL_PartiallyFullExplanation"
+		Me.LBL_PartiallyFullExplanation.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.LBL_PartiallyFullExplanation.Size = New System.Drawing.Size(112, 29)
+		Me.LBL_PartiallyFullExplanation.TabIndex = 227
+		Me.LBL_PartiallyFullExplanation.Text = "Note: This only works with certain junctions."
+		Me.LBL_PartiallyFull.BackColor = System.Drawing.Color.Transparent
+		Me.LBL_PartiallyFull.Cursor = System.Windows.Forms.Cursors.Default
+		Me.LBL_PartiallyFull.ForeColor = System.Drawing.SystemColors.ControlText
+		Me.LBL_PartiallyFull.Location = New System.Drawing.Point(12, 21)
+		Me.LBL_PartiallyFull.Name = "LBL_PartiallyFull"
+		Me.LBL_PartiallyFull.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.LBL_PartiallyFull.Size = New System.Drawing.Size(104, 14)
+		Me.LBL_PartiallyFull.TabIndex = 228
+		Me.LBL_PartiallyFull.Text = "Percent Full Initially:"
+		Me.CHK_UsePipeElev.BackColor = System.Drawing.SystemColors.Control
+		Me.CHK_UsePipeElev.Cursor = System.Windows.Forms.Cursors.Default
+		Me.CHK_UsePipeElev.ForeColor = System.Drawing.SystemColors.ControlText
+		Me.CHK_UsePipeElev.Location = New System.Drawing.Point(308, 142)
+		Me.CHK_UsePipeElev.Name = "CHK_UsePipeElev"
+		Me.CHK_UsePipeElev.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.CHK_UsePipeElev.Size = New System.Drawing.Size(182, 18)
+		Me.CHK_UsePipeElev.TabIndex = 122
+		Me.CHK_UsePipeElev.Text = "U&se Intermediate Pipe Elevations"
+		Me.CHK_UsePipeElev.UseVisualStyleBackColor = False
+		Me.FRM_PipeElev.BackColor = System.Drawing.SystemColors.Control
+		Me.FRM_PipeElev.Controls.Add(Me.BTN_ShowElevGraph)
+		Me.FRM_PipeElev.Controls.Add(Me.PIC_ButtonImage)
+		Me.FRM_PipeElev.Controls.Add(Me.BTN_EditElevGrid)
+		Me.FRM_PipeElev.Controls.Add(Me.CMB_ElevationUnits)
+		Me.FRM_PipeElev.Controls.Add(Me.CMB_NumIntermediateElevations)
+		Me.FRM_PipeElev.Controls.Add(Me.GRD_PipeElev)
+		Me.FRM_PipeElev.Controls.Add(Me.LBL_ElevationUnits)
+		Me.FRM_PipeElev.Controls.Add(Me.LBL_NumIntermediateElevations)
+		Me.FRM_PipeElev.ForeColor = System.Drawing.SystemColors.ControlText
+		Me.FRM_PipeElev.Location = New System.Drawing.Point(301, 143)
+		Me.FRM_PipeElev.Name = "FRM_PipeElev"
+		Me.FRM_PipeElev.Padding = New System.Windows.Forms.Padding(0)
+		Me.FRM_PipeElev.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.FRM_PipeElev.Size = New System.Drawing.Size(290, 204)
+		Me.FRM_PipeElev.TabIndex = 121
+		Me.FRM_PipeElev.TabStop = False
+		Me.BTN_ShowElevGraph.BackColor = System.Drawing.SystemColors.Control
+		Me.BTN_ShowElevGraph.Cursor = System.Windows.Forms.Cursors.Default
+		Me.BTN_ShowElevGraph.ForeColor = System.Drawing.SystemColors.ControlText
+		Me.BTN_ShowElevGraph.Location = New System.Drawing.Point(110, 176)
+		Me.BTN_ShowElevGraph.Name = "BTN_ShowElevGraph"
+		Me.BTN_ShowElevGraph.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.BTN_ShowElevGraph.Size = New System.Drawing.Size(94, 21)
+		Me.BTN_ShowElevGraph.TabIndex = 129
+		Me.BTN_ShowElevGraph.Text = "Sho&w Graph..."
+		Me.BTN_ShowElevGraph.UseVisualStyleBackColor = False
+		Me.PIC_ButtonImage.BackColor = System.Drawing.SystemColors.Control
+		Me.PIC_ButtonImage.Cursor = System.Windows.Forms.Cursors.Default
+		Me.PIC_ButtonImage.ForeColor = System.Drawing.SystemColors.ControlText
+		Me.PIC_ButtonImage.Image = CType(resources.GetObject("PIC_ButtonImage.Image"), System.Drawing.Image)
+		Me.PIC_ButtonImage.Location = New System.Drawing.Point(79, 184)
+		Me.PIC_ButtonImage.Name = "PIC_ButtonImage"
+		Me.PIC_ButtonImage.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.PIC_ButtonImage.Size = New System.Drawing.Size(13, 6)
+		Me.PIC_ButtonImage.TabIndex = 193
+		Me.PIC_ButtonImage.TabStop = False
+		Me.BTN_EditElevGrid.BackColor = System.Drawing.SystemColors.Control
+		Me.BTN_EditElevGrid.Cursor = System.Windows.Forms.Cursors.Default
+		Me.BTN_EditElevGrid.ForeColor = System.Drawing.SystemColors.ControlText
+		Me.BTN_EditElevGrid.Location = New System.Drawing.Point(17, 176)
+		Me.BTN_EditElevGrid.Name = "BTN_EditElevGrid"
+		Me.BTN_EditElevGrid.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.BTN_EditElevGrid.Size = New System.Drawing.Size(81, 21)
+		Me.BTN_EditElevGrid.TabIndex = 128
+		Me.BTN_EditElevGrid.Text = "Ed&it Table      "
+		Me.BTN_EditElevGrid.UseVisualStyleBackColor = False
+		Me.CMB_ElevationUnits.BackColor = System.Drawing.SystemColors.Window
+		Me.CMB_ElevationUnits.Cursor = System.Windows.Forms.Cursors.Default
+		Me.CMB_ElevationUnits.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+		Me.CMB_ElevationUnits.ForeColor = System.Drawing.SystemColors.WindowText
+		Me.CMB_ElevationUnits.Location = New System.Drawing.Point(102, 23)
+		Me.CMB_ElevationUnits.Name = "CMB_ElevationUnits"
+		Me.CMB_ElevationUnits.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.CMB_ElevationUnits.Size = New System.Drawing.Size(89, 21)
+		Me.CMB_ElevationUnits.TabIndex = 124
+		Me.CMB_NumIntermediateElevations.BackColor = System.Drawing.SystemColors.Window
+		Me.CMB_NumIntermediateElevations.Cursor = System.Windows.Forms.Cursors.Default
+		Me.CMB_NumIntermediateElevations.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+		Me.CMB_NumIntermediateElevations.ForeColor = System.Drawing.SystemColors.WindowText
+		Me.CMB_NumIntermediateElevations.Location = New System.Drawing.Point(194, 47)
+		Me.CMB_NumIntermediateElevations.Name = "CMB_NumIntermediateElevations"
+		Me.CMB_NumIntermediateElevations.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.CMB_NumIntermediateElevations.Size = New System.Drawing.Size(74, 21)
+		Me.CMB_NumIntermediateElevations.TabIndex = 126
+		Me.GRD_PipeElev.ColumnInfo = "10,1,0,0,0,95,Columns:"
+		Me.GRD_PipeElev.Editable = C1.Win.C1FlexGrid.Classic.EditableSettings.flexEDKbdMouse
+		Me.GRD_PipeElev.GridColorFixed = System.Drawing.SystemColors.ControlDark
+		Me.GRD_PipeElev.HighLight = C1.Win.C1FlexGrid.HighLightEnum.Never
+		Me.GRD_PipeElev.Location = New System.Drawing.Point(17, 75)
+		Me.GRD_PipeElev.Name = "GRD_PipeElev"
+		Me.GRD_PipeElev.NodeClosedPicture = Nothing
+		Me.GRD_PipeElev.NodeOpenPicture = Nothing
+		Me.GRD_PipeElev.OutlineCol = -1
+		Me.GRD_PipeElev.ShowSortPosition = C1.Win.C1FlexGrid.ShowSortPositionEnum.None
+		Me.GRD_PipeElev.Size = New System.Drawing.Size(257, 97)
+		Me.GRD_PipeElev.TabIndex = 127
+		Me.GRD_PipeElev.TreeColor = System.Drawing.Color.DarkGray
+		Me.LBL_ElevationUnits.BackColor = System.Drawing.SystemColors.Control
+		Me.LBL_ElevationUnits.Cursor = System.Windows.Forms.Cursors.Default
+		Me.LBL_ElevationUnits.ForeColor = System.Drawing.SystemColors.ControlText
+		Me.LBL_ElevationUnits.Location = New System.Drawing.Point(17, 28)
+		Me.LBL_ElevationUnits.Name = "LBL_ElevationUnits"
+		Me.LBL_ElevationUnits.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.LBL_ElevationUnits.Size = New System.Drawing.Size(94, 14)
+		Me.LBL_ElevationUnits.TabIndex = 123
+		Me.LBL_ElevationUnits.Text = "Elevation Units:"
+		Me.LBL_NumIntermediateElevations.BackColor = System.Drawing.SystemColors.Control
+		Me.LBL_NumIntermediateElevations.Cursor = System.Windows.Forms.Cursors.Default
+		Me.LBL_NumIntermediateElevations.ForeColor = System.Drawing.SystemColors.ControlText
+		Me.LBL_NumIntermediateElevations.Location = New System.Drawing.Point(17, 52)
+		Me.LBL_NumIntermediateElevations.Name = "LBL_NumIntermediateElevations"
+		Me.LBL_NumIntermediateElevations.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.LBL_NumIntermediateElevations.Size = New System.Drawing.Size(175, 14)
+		Me.LBL_NumIntermediateElevations.TabIndex = 125
+		Me.LBL_NumIntermediateElevations.Text = "Number of Intermediate Elevations:"
+		Me.FRM_ParallelPipes.BackColor = System.Drawing.SystemColors.Control
+		Me.FRM_ParallelPipes.Controls.Add(Me.TXT_ParallelPipes)
+		Me.FRM_ParallelPipes.Controls.Add(Me.LBL_ParallelPipes)
+		Me.FRM_ParallelPipes.ForeColor = System.Drawing.SystemColors.ControlText
+		Me.FRM_ParallelPipes.Location = New System.Drawing.Point(14, 88)
+		Me.FRM_ParallelPipes.Name = "FRM_ParallelPipes"
+		Me.FRM_ParallelPipes.Padding = New System.Windows.Forms.Padding(0)
+		Me.FRM_ParallelPipes.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.FRM_ParallelPipes.Size = New System.Drawing.Size(204, 50)
+		Me.FRM_ParallelPipes.TabIndex = 103
+		Me.FRM_ParallelPipes.TabStop = False
+		Me.FRM_ParallelPipes.Text = "Parallel Pipes"
+		Me.TXT_ParallelPipes.AcceptsReturn = True
+		Me.TXT_ParallelPipes.BackColor = System.Drawing.SystemColors.Window
+		Me.TXT_ParallelPipes.Cursor = System.Windows.Forms.Cursors.IBeam
+		Me.TXT_ParallelPipes.ForeColor = System.Drawing.SystemColors.WindowText
+		Me.TXT_ParallelPipes.Location = New System.Drawing.Point(64, 19)
+		Me.TXT_ParallelPipes.MaxLength = 0
+		Me.TXT_ParallelPipes.Name = "TXT_ParallelPipes"
+		Me.TXT_ParallelPipes.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.TXT_ParallelPipes.Size = New System.Drawing.Size(50, 20)
+		Me.TXT_ParallelPipes.TabIndex = 105
+		Me.LBL_ParallelPipes.BackColor = System.Drawing.SystemColors.Control
+		Me.LBL_ParallelPipes.Cursor = System.Windows.Forms.Cursors.Default
+		Me.LBL_ParallelPipes.ForeColor = System.Drawing.SystemColors.ControlText
+		Me.LBL_ParallelPipes.Location = New System.Drawing.Point(12, 21)
+		Me.LBL_ParallelPipes.Name = "LBL_ParallelPipes"
+		Me.LBL_ParallelPipes.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.LBL_ParallelPipes.Size = New System.Drawing.Size(53, 14)
+		Me.LBL_ParallelPipes.TabIndex = 104
+		Me.LBL_ParallelPipes.Text = "&Number:"
+		Me.FRM_SizeColor.BackColor = System.Drawing.SystemColors.Control
+		Me.FRM_SizeColor.Controls.Add(Me.FRM_PipeLineSize)
+		Me.FRM_SizeColor.Controls.Add(Me.OPT_SizeDefaults_Customize)
+		Me.FRM_SizeColor.Controls.Add(Me.OPT_SizeDefaults_Workspace)
+		Me.FRM_SizeColor.Controls.Add(Me.FRM_Color)
+		Me.FRM_SizeColor.ForeColor = System.Drawing.SystemColors.ControlText
+		Me.FRM_SizeColor.Location = New System.Drawing.Point(14, 143)
+		Me.FRM_SizeColor.Name = "FRM_SizeColor"
+		Me.FRM_SizeColor.Padding = New System.Windows.Forms.Padding(0)
+		Me.FRM_SizeColor.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.FRM_SizeColor.Size = New System.Drawing.Size(274, 204)
+		Me.FRM_SizeColor.TabIndex = 130
+		Me.FRM_SizeColor.TabStop = False
+		Me.FRM_SizeColor.Text = "Pipe Line Size and Color"
+		Me.FRM_PipeLineSize.BackColor = System.Drawing.SystemColors.Control
+		Me.FRM_PipeLineSize.Controls.Add(Me.Lin_Sample)
+		Me.FRM_PipeLineSize.Controls.Add(Me.CMB_PipeThickness)
+		Me.FRM_PipeLineSize.Controls.Add(Me.LBL_Sample)
+		Me.FRM_PipeLineSize.Controls.Add(Me.LBL_PipeThickness)
+		Me.FRM_PipeLineSize.ForeColor = System.Drawing.SystemColors.ControlText
+		Me.FRM_PipeLineSize.Location = New System.Drawing.Point(12, 49)
+		Me.FRM_PipeLineSize.Name = "FRM_PipeLineSize"
+		Me.FRM_PipeLineSize.Padding = New System.Windows.Forms.Padding(0)
+		Me.FRM_PipeLineSize.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.FRM_PipeLineSize.Size = New System.Drawing.Size(251, 52)
+		Me.FRM_PipeLineSize.TabIndex = 133
+		Me.FRM_PipeLineSize.TabStop = False
+		Me.Lin_Sample.BackColor = System.Drawing.Color.Black
+		Me.Lin_Sample.Location = New System.Drawing.Point(89, 37)
+		Me.Lin_Sample.Name = "Lin_Sample"
+		Me.Lin_Sample.Size = New System.Drawing.Size(149, 1)
+		Me.Lin_Sample.TabIndex = 137
+		Me.CMB_PipeThickness.BackColor = System.Drawing.SystemColors.Window
+		Me.CMB_PipeThickness.Cursor = System.Windows.Forms.Cursors.Default
+		Me.CMB_PipeThickness.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+		Me.CMB_PipeThickness.ForeColor = System.Drawing.SystemColors.WindowText
+		Me.CMB_PipeThickness.Location = New System.Drawing.Point(190, 11)
+		Me.CMB_PipeThickness.Name = "CMB_PipeThickness"
+		Me.CMB_PipeThickness.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.CMB_PipeThickness.Size = New System.Drawing.Size(49, 21)
+		Me.CMB_PipeThickness.TabIndex = 135
+		Me.LBL_Sample.BackColor = System.Drawing.SystemColors.Control
+		Me.LBL_Sample.Cursor = System.Windows.Forms.Cursors.Default
+		Me.LBL_Sample.ForeColor = System.Drawing.SystemColors.ControlText
+		Me.LBL_Sample.Location = New System.Drawing.Point(33, 32)
+		Me.LBL_Sample.Name = "LBL_Sample"
+		Me.LBL_Sample.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.LBL_Sample.Size = New System.Drawing.Size(57, 14)
+		Me.LBL_Sample.TabIndex = 136
+		Me.LBL_Sample.Text = "Sample:"
+		Me.LBL_PipeThickness.BackColor = System.Drawing.SystemColors.Control
+		Me.LBL_PipeThickness.Cursor = System.Windows.Forms.Cursors.Default
+		Me.LBL_PipeThickness.ForeColor = System.Drawing.SystemColors.ControlText
+		Me.LBL_PipeThickness.Location = New System.Drawing.Point(11, 14)
+		Me.LBL_PipeThickness.Name = "LBL_PipeThickness"
+		Me.LBL_PipeThickness.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.LBL_PipeThickness.Size = New System.Drawing.Size(164, 14)
+		Me.LBL_PipeThickness.TabIndex = 134
+		Me.LBL_PipeThickness.Text = "Pipe Line Thickness (pi&xels):"
+		Me.OPT_SizeDefaults_Customize.BackColor = System.Drawing.SystemColors.Control
+		Me.OPT_SizeDefaults_Customize.Cursor = System.Windows.Forms.Cursors.Default
+		Me.OPT_SizeDefaults_Customize.ForeColor = System.Drawing.SystemColors.ControlText
+		Me.OPT_SizeDefaults_Customize.Location = New System.Drawing.Point(20, 31)
+		Me.OPT_SizeDefaults_Customize.Name = "OPT_SizeDefaults_Customize"
+		Me.OPT_SizeDefaults_Customize.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.OPT_SizeDefaults_Customize.Size = New System.Drawing.Size(144, 19)
+		Me.OPT_SizeDefaults_Customize.TabIndex = 132
+		Me.OPT_SizeDefaults_Customize.TabStop = True
+		Me.OPT_SizeDefaults_Customize.Tag = "1"
+		Me.OPT_SizeDefaults_Customize.Text = "Customize Pipe Line Size"
+		Me.OPT_SizeDefaults_Customize.UseVisualStyleBackColor = False
+		Me.OPT_SizeDefaults_Workspace.BackColor = System.Drawing.SystemColors.Control
+		Me.OPT_SizeDefaults_Workspace.Cursor = System.Windows.Forms.Cursors.Default
+		Me.OPT_SizeDefaults_Workspace.ForeColor = System.Drawing.SystemColors.ControlText
+		Me.OPT_SizeDefaults_Workspace.Location = New System.Drawing.Point(20, 15)
+		Me.OPT_SizeDefaults_Workspace.Name = "OPT_SizeDefaults_Workspace"
+		Me.OPT_SizeDefaults_Workspace.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.OPT_SizeDefaults_Workspace.Size = New System.Drawing.Size(246, 19)
+		Me.OPT_SizeDefaults_Workspace.TabIndex = 131
+		Me.OPT_SizeDefaults_Workspace.TabStop = True
+		Me.OPT_SizeDefaults_Workspace.Tag = "0"
+		Me.OPT_SizeDefaults_Workspace.Text = "Use Workspace Default for Pipe Line Size"
+		Me.OPT_SizeDefaults_Workspace.UseVisualStyleBackColor = False
+		Me.FRM_Color.BackColor = System.Drawing.SystemColors.Control
+		Me.FRM_Color.Controls.Add(Me.FRM_PipeLineColor)
+		Me.FRM_Color.Controls.Add(Me.OPT_ColorDefaults_Workspace)
+		Me.FRM_Color.Controls.Add(Me.OPT_ColorDefaults_Customize)
+		Me.FRM_Color.Cursor = System.Windows.Forms.Cursors.Default
+		Me.FRM_Color.ForeColor = System.Drawing.SystemColors.ControlText
+		Me.FRM_Color.Location = New System.Drawing.Point(10, 104)
+		Me.FRM_Color.Name = "FRM_Color"
+		Me.FRM_Color.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.FRM_Color.Size = New System.Drawing.Size(257, 84)
+		Me.FRM_Color.TabIndex = 137
+		Me.FRM_PipeLineColor.BackColor = System.Drawing.SystemColors.Control
+		Me.FRM_PipeLineColor.Controls.Add(Me.BTN_SetColors)
+		Me.FRM_PipeLineColor.Controls.Add(Me.LBL_PipeLineColor)
+		Me.FRM_PipeLineColor.Controls.Add(Me.LBL_PipeColor)
+		Me.FRM_PipeLineColor.ForeColor = System.Drawing.SystemColors.ControlText
+		Me.FRM_PipeLineColor.Location = New System.Drawing.Point(3, 38)
+		Me.FRM_PipeLineColor.Name = "FRM_PipeLineColor"
+		Me.FRM_PipeLineColor.Padding = New System.Windows.Forms.Padding(0)
+		Me.FRM_PipeLineColor.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.FRM_PipeLineColor.Size = New System.Drawing.Size(250, 43)
+		Me.FRM_PipeLineColor.TabIndex = 140
+		Me.FRM_PipeLineColor.TabStop = False
+		Me.LBL_PipeLineColor.BackColor = System.Drawing.SystemColors.Control
+		Me.LBL_PipeLineColor.Cursor = System.Windows.Forms.Cursors.Default
+		Me.LBL_PipeLineColor.ForeColor = System.Drawing.SystemColors.ControlText
+		Me.LBL_PipeLineColor.Location = New System.Drawing.Point(11, 19)
+		Me.LBL_PipeLineColor.Name = "LBL_PipeLineColor"
+		Me.LBL_PipeLineColor.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.LBL_PipeLineColor.Size = New System.Drawing.Size(82, 14)
+		Me.LBL_PipeLineColor.TabIndex = 141
+		Me.LBL_PipeLineColor.Text = "Pipe Line Color:"
+		Me.LBL_PipeColor.BackColor = System.Drawing.SystemColors.Window
+		Me.LBL_PipeColor.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+		Me.LBL_PipeColor.Cursor = System.Windows.Forms.Cursors.Default
+		Me.LBL_PipeColor.ForeColor = System.Drawing.SystemColors.WindowText
+		Me.LBL_PipeColor.Location = New System.Drawing.Point(95, 16)
+		Me.LBL_PipeColor.Name = "LBL_PipeColor"
+		Me.LBL_PipeColor.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.LBL_PipeColor.Size = New System.Drawing.Size(61, 18)
+		Me.LBL_PipeColor.TabIndex = 142
+		Me.OPT_ColorDefaults_Workspace.BackColor = System.Drawing.SystemColors.Control
+		Me.OPT_ColorDefaults_Workspace.Cursor = System.Windows.Forms.Cursors.Default
+		Me.OPT_ColorDefaults_Workspace.ForeColor = System.Drawing.SystemColors.ControlText
+		Me.OPT_ColorDefaults_Workspace.Location = New System.Drawing.Point(10, 5)
+		Me.OPT_ColorDefaults_Workspace.Name = "OPT_ColorDefaults_Workspace"
+		Me.OPT_ColorDefaults_Workspace.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.OPT_ColorDefaults_Workspace.Size = New System.Drawing.Size(246, 19)
+		Me.OPT_ColorDefaults_Workspace.TabIndex = 138
+		Me.OPT_ColorDefaults_Workspace.TabStop = True
+		Me.OPT_ColorDefaults_Workspace.Tag = "0"
+		Me.OPT_ColorDefaults_Workspace.Text = "Use Workspace Default for Pipe Line Color"
+		Me.OPT_ColorDefaults_Workspace.UseVisualStyleBackColor = False
+		Me.OPT_ColorDefaults_Customize.BackColor = System.Drawing.SystemColors.Control
+		Me.OPT_ColorDefaults_Customize.Cursor = System.Windows.Forms.Cursors.Default
+		Me.OPT_ColorDefaults_Customize.ForeColor = System.Drawing.SystemColors.ControlText
+		Me.OPT_ColorDefaults_Customize.Location = New System.Drawing.Point(10, 21)
+		Me.OPT_ColorDefaults_Customize.Name = "OPT_ColorDefaults_Customize"
+		Me.OPT_ColorDefaults_Customize.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.OPT_ColorDefaults_Customize.Size = New System.Drawing.Size(155, 19)
+		Me.OPT_ColorDefaults_Customize.TabIndex = 139
+		Me.OPT_ColorDefaults_Customize.TabStop = True
+		Me.OPT_ColorDefaults_Customize.Tag = "1"
+		Me.OPT_ColorDefaults_Customize.Text = "Customize Pipe Line Color"
+		Me.OPT_ColorDefaults_Customize.UseVisualStyleBackColor = False
+		Me.FRM_InitialFlow.BackColor = System.Drawing.SystemColors.Control
+		Me.FRM_InitialFlow.Controls.Add(Me.CMB_InitialFlowUnits)
+		Me.FRM_InitialFlow.Controls.Add(Me.TXT_InitialFlow)
+		Me.FRM_InitialFlow.Controls.Add(Me.CMB_FlowParameterType)
+		Me.FRM_InitialFlow.ForeColor = System.Drawing.SystemColors.ControlText
+		Me.FRM_InitialFlow.Location = New System.Drawing.Point(14, 14)
+		Me.FRM_InitialFlow.Name = "FRM_InitialFlow"
+		Me.FRM_InitialFlow.Padding = New System.Windows.Forms.Padding(0)
+		Me.FRM_InitialFlow.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.FRM_InitialFlow.Size = New System.Drawing.Size(204, 72)
+		Me.FRM_InitialFlow.TabIndex = 99
+		Me.FRM_InitialFlow.TabStop = False
+		Me.FRM_InitialFlow.Text = "&Initial Flow Guess"
+		Me.CMB_InitialFlowUnits.BackColor = System.Drawing.SystemColors.Window
+		Me.CMB_InitialFlowUnits.Cursor = System.Windows.Forms.Cursors.Default
+		Me.CMB_InitialFlowUnits.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+		Me.CMB_InitialFlowUnits.ForeColor = System.Drawing.SystemColors.WindowText
+		Me.CMB_InitialFlowUnits.Location = New System.Drawing.Point(91, 45)
+		Me.CMB_InitialFlowUnits.Name = "CMB_InitialFlowUnits"
+		Me.CMB_InitialFlowUnits.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.CMB_InitialFlowUnits.Size = New System.Drawing.Size(96, 21)
+		Me.CMB_InitialFlowUnits.TabIndex = 102
+		Me.TXT_InitialFlow.AcceptsReturn = True
+		Me.TXT_InitialFlow.BackColor = System.Drawing.SystemColors.Window
+		Me.TXT_InitialFlow.Cursor = System.Windows.Forms.Cursors.IBeam
+		Me.TXT_InitialFlow.ForeColor = System.Drawing.SystemColors.WindowText
+		Me.TXT_InitialFlow.Location = New System.Drawing.Point(16, 45)
+		Me.TXT_InitialFlow.MaxLength = 0
+		Me.TXT_InitialFlow.Name = "TXT_InitialFlow"
+		Me.TXT_InitialFlow.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.TXT_InitialFlow.Size = New System.Drawing.Size(67, 20)
+		Me.TXT_InitialFlow.TabIndex = 101
+		Me.CMB_FlowParameterType.BackColor = System.Drawing.SystemColors.Window
+		Me.CMB_FlowParameterType.Cursor = System.Windows.Forms.Cursors.Default
+	End Sub
+#End Region
+End Class

@@ -1,0 +1,497 @@
+Option Compare Text
+Option Strict Off
+Option Explicit On
+
+Imports VB = Microsoft.VisualBasic
+Imports C1.Win.C1List
+Imports C1.Win.C1FlexGrid
+Partial Friend Class PressureJctForm
+	Inherits System.Windows.Forms.Form
+	Implements JUNCTION.iCommonJunctionForm, JUNCTION.iCommonJunctionTransientform
+	
+	''' <summary>
+	''' Copies FormJctObj's known-pressure data into the controls. The pipe grid is rebuilt only
+	''' when FillGrid is -1.
+	''' </summary>
+	Private Sub Load_PressureJctData()
+		
+		' In EXE mode a failing statement is skipped, so the rest of the form still loads.
+		If EXE_Mode Then On Error Resume Next
+		
+		Dim NRows As Integer
+		Dim Index, OutIndex As Integer
+		Dim idx As Integer
+		Dim Value As Boolean
+		
+		SetupJctName(Me)
+		' When the grid is not rebuilt, NRows keeps the current count of data rows, excluding the
+		' header.
+		If GRD_PipeData.Rows > 1 Then NRows = GRD_PipeData.Rows - 1
+		ColOnFocus = 0
+		RowOnFocus = 0
+		If FillGrid = -1 Then
+			'Clear
+			GRD_PipeData.Rows = 1
+			If CurrentJctIndex > 0 Then
+				'set up grid of connected pipes
+				NRows = FormJctObj.NumberOfPipes
+				' A junction with no pipes still gets row 1, so the row exists for SizeGrid to
+				' hide.
+				If NRows >= 1 Then
+					GRD_PipeData.Rows = NRows + 1
+				Else
+					GRD_PipeData.Rows = 2
+				End If
+			Else
+				NRows = 1
+				GRD_PipeData.Rows = NRows + 1
+			End If
+		End If
+		
+		OriginalCustomData = ""
+		If Not EmptyString(FormJctObj.CustomName) Then
+			SetCustomCombo(Me)
+			OriginalCustomData = FormJctObj.JPresKnown.BuildJctTypeData(True)
+		End If
+		
+		With FormJctObj.JPresKnown
+			If Not EmptyString(.FluidName) Then
+				Value = Change_ComboBox_ListIndex(CMB_Fluid, .FluidName, False, False, False)
+
+			End If
+			TXT_Pressure.Text = ""
+			If UnitsExist(.PressureUnits) = True Then
+				Value = Change_ComboBox_ListIndex(CMB_PressureUnits, .PressureUnits, False, False, False)
+				' The value is filled in only when its units were selected. Otherwise the box
+				' stays blank, so a number never shows beside the wrong units.
+				If Value = True Then TXT_Pressure.Text = ToSTR(.Pressure)
+			End If
+			TXT_Temperature.Text = ""
+			If IsHeatTransferModeled = True Then
+				If UnitsExist(.TemperatureUnits) = True Then
+					Value = Change_ComboBox_ListIndex(CMB_TemperatureUnits, .TemperatureUnits, False, False, False)
+					If Value = True Then TXT_Temperature.Text = ToSTR(.Temperature)
+				End If
+			End If
+			If .BalanceEnergy = True Then
+				CHK_BalanceEnergy.CheckState = System.Windows.Forms.CheckState.Checked
+			Else
+				CHK_BalanceEnergy.CheckState = System.Windows.Forms.CheckState.Unchecked
+			End If
+			If .BalanceConcentration = True Then
+				CHK_BalanceConcentration.CheckState = System.Windows.Forms.CheckState.Checked
+			Else
+				CHK_BalanceConcentration.CheckState = System.Windows.Forms.CheckState.Unchecked
+			End If
+			If UnitsExist(.RestrictedAreaUnits) = True Then
+				Value = Change_ComboBox_ListIndex(CMB_CdAUnits, .RestrictedAreaUnits, False, False, False)
+				If Value = True Then TXT_CdA.Text = ToSTR(.RestrictedArea)
+			End If
+			
+			Select Case .Stagnation
+				Case 0
+					OPT_Stagnation_Stagnation.Checked = True
+				Case 1
+					OPT_Stagnation_Static.Checked = True
+			End Select
+			
+			'load transient data
+			LoadTransientGridHeaders()
+			
+			For idx = 0 To 1
+				Select Case idx 
+					Case 0
+						ResetMaxGridRowsOnDataLoad(GRD_TransientData_FirstTransient, .Item(idx).NumDataPoints, 1)
+						With .Item(idx)
+							For Index = 1 To .NumDataPoints
+								' X values in other units are converted to preferred units 24
+								' before display. For example, a stored 2 with a factor of 60
+								' shows as 120.
+								If ParameterData.PreferredUnits(24) = .XUnits Then
+									GRD_TransientData_FirstTransient.set_TextMatrix(Index, 1, ToSTR(.XValue(Index)))
+								Else
+									GRD_TransientData_FirstTransient.set_TextMatrix(Index, 1, FormatStandard(.XValue(Index) * GetConversionFactor(24, .XUnits, ParameterData.PreferredUnits(24)), True))
+								End If
+								' Y values not above the flag from GetSpecialOutputFlags(0, True)
+								' are shown as blank cells rather than as numbers.
+								If .YValue(Index, 1) > GetSpecialOutputFlags(0, True) Then
+									GRD_TransientData_FirstTransient.set_TextMatrix(Index, 2, ToSTR(.YValue(Index, 1)))
+								Else
+									GRD_TransientData_FirstTransient.set_TextMatrix(Index, 2, "")
+								End If
+							Next Index
+						End With
+						SetCheckBox(CHK_RepeatTransient_FirstTransient, .RepeatTransient(idx))
+					Case 1
+						ResetMaxGridRowsOnDataLoad(GRD_TransientData_SecondTransient, .Item(idx).NumDataPoints, 1)
+						With .Item(idx)
+							For Index = 1 To .NumDataPoints
+								If ParameterData.PreferredUnits(24) = .XUnits Then
+									GRD_TransientData_SecondTransient.set_TextMatrix(Index, 1, ToSTR(.XValue(Index)))
+								Else
+									GRD_TransientData_SecondTransient.set_TextMatrix(Index, 1, FormatStandard(.XValue(Index) * GetConversionFactor(24, .XUnits, ParameterData.PreferredUnits(24)), True))
+								End If
+								If .YValue(Index, 1) > GetSpecialOutputFlags(0, True) Then
+									GRD_TransientData_SecondTransient.set_TextMatrix(Index, 2, ToSTR(.YValue(Index, 1)))
+								Else
+									GRD_TransientData_SecondTransient.set_TextMatrix(Index, 2, "")
+								End If
+							Next Index
+						End With
+						SetCheckBox(CHK_RepeatTransient_SecondTransient, .RepeatTransient(idx))
+				End Select
+			Next idx 
+			
+			' Negative stored choices are raised to 0 so the Select Case blocks below check the
+			' first option. Without this, ClearOptions would leave every button in the frame
+			' unchecked.
+			If .PctDependentValues < 0 Then .PctDependentValues = 0
+			If .TransientSpecialCondition < 0 Then .TransientSpecialCondition = 0
+			If .AbsoluteTime < 0 Then .AbsoluteTime = 0
+			
+			ClearOptions(FRM_TransientData)
+			ClearOptions(FRM_ApplyTransient)
+			ClearOptions(FRM_Event)
+			
+			Select Case .PctDependentValues
+				Case 0
+					OPT_AbsoluteTransient_Absolute.Checked = True
+				Case 1
+					OPT_AbsoluteTransient_Relative.Checked = True
+			End Select
+			
+			Select Case .AbsoluteTime
+				Case 0
+					OPT_StartTransient_Time.Checked = True
+				Case 1
+					OPT_StartTransient_Single.Checked = True
+				Case 2
+					OPT_StartTransient_DualCyclic.Checked = True
+				Case 3
+					OPT_StartTransient_DualSequential.Checked = True
+			End Select
+			
+			'Load Events
+			For idx = 0 To 1
+				Select Case idx
+					Case 0
+						' The first event applies to every start mode except time (AbsoluteTime 1
+						' to 3). The second event applies only to the dual modes (2 and 3).
+						If .AbsoluteTime >= 1 Then
+							LoadEventsinCombo(CMB_EventParameter_FirstEvent)
+							' A negative EventParameter means no event is stored, so the event
+							' combos keep their defaults.
+							If .EventParameter(idx) >= 0 Then
+								Index = CMB_EventParameter_FirstEvent.RENVEVIAListGetIndex(.EventParameter(idx))
+								' A lookup result of -1 means the stored value is not in the list.
+								' The current selection is then left unchanged.
+								If Index >= 0 Then CMB_EventParameter_FirstEvent.SelectedIndex = Index
+								Index = CMB_EventOperator_FirstEvent.RENVEVIAListGetIndex(.EventOperator(idx))
+								If Index >= 0 Then CMB_EventOperator_FirstEvent.SelectedIndex = Index
+								Value = Change_ComboBox_ListIndex(CMB_EventValueUnits_FirstEvent, .EventValueUnits(idx), False, False, False)
+								If Value = True Then TXT_EventValue_FirstEvent.Text = ToSTR(.EventValue(idx))
+								Index = CMB_EventFirstLocation_FirstEvent.RENVEVIAListGetIndex(.EventFirstLocation(idx))
+								If Index >= 0 Then CMB_EventFirstLocation_FirstEvent.SelectedIndex = Index
+								Index = CMB_EventFirstObject_FirstEvent.RENVEVIAListGetIndex(.EventFirstObject(idx))
+								If Index >= 0 Then CMB_EventFirstObject_FirstEvent.SelectedIndex = Index
+								Index = CMB_EventSecondLocation_FirstEvent.RENVEVIAListGetIndex(.EventSecondLocation(idx))
+								If Index >= 0 Then CMB_EventSecondLocation_FirstEvent.SelectedIndex = Index
+								Index = CMB_EventSecondObject_FirstEvent.RENVEVIAListGetIndex(.EventSecondObject(idx))
+								If Index >= 0 Then CMB_EventSecondObject_FirstEvent.SelectedIndex = Index
+							End If
+						End If
+					Case 1
+						If .AbsoluteTime >= 2 Then
+							LoadEventsinCombo(CMB_EventParameter_SecondEvent)
+							If .EventParameter(idx) >= 0 Then
+								Index = CMB_EventParameter_SecondEvent.RENVEVIAListGetIndex(.EventParameter(idx))
+								If Index >= 0 Then CMB_EventParameter_SecondEvent.SelectedIndex = Index
+								Index = CMB_EventOperator_SecondEvent.RENVEVIAListGetIndex(.EventOperator(idx))
+								If Index >= 0 Then CMB_EventOperator_SecondEvent.SelectedIndex = Index
+								Value = Change_ComboBox_ListIndex(CMB_EventValueUnits_SecondEvent, .EventValueUnits(idx), False, False, False)
+								If Value = True Then TXT_EventValue_SecondEvent.Text = ToSTR(.EventValue(idx))
+								Index = CMB_EventFirstLocation_SecondEvent.RENVEVIAListGetIndex(.EventFirstLocation(idx))
+								If Index >= 0 Then CMB_EventFirstLocation_SecondEvent.SelectedIndex = Index
+								Index = CMB_EventFirstObject_SecondEvent.RENVEVIAListGetIndex(.EventFirstObject(idx))
+								If Index >= 0 Then CMB_EventFirstObject_SecondEvent.SelectedIndex = Index
+								Index = CMB_EventSecondLocation_SecondEvent.RENVEVIAListGetIndex(.EventSecondLocation(idx))
+								If Index >= 0 Then CMB_EventSecondLocation_SecondEvent.SelectedIndex = Index
+								Index = CMB_EventSecondObject_SecondEvent.RENVEVIAListGetIndex(.EventSecondObject(idx))
+								If Index >= 0 Then CMB_EventSecondObject_SecondEvent.SelectedIndex = Index
+							End If
+						End If
+				End Select
+			Next idx 
+			ClearOptions(FRM_Sizing)
+			' Only 0, 2 and 3 select an option. Any other value leaves the sizing options cleared.
+			Select Case .OptimizeFlag
+				Case 0
+					OPT_IncludeCost_DoNotInclude.Checked = True
+				Case 2
+					OPT_IncludeCost_CostReportOnly.Checked = True
+				Case 3
+					' "All" is offered only when automated sizing is used somewhere. Otherwise the
+					' form falls back to cost report only.
+					If IsAutomatedSizingUsedAny = True Then
+						OPT_IncludeCost_All.Checked = True
+					Else
+						OPT_IncludeCost_CostReportOnly.Checked = True
+					End If
+			End Select
+			FillJctCostInfo(LST_CostsInfo, FormJctObj)
+
+		End With
+		
+		'Connecting pipes data
+		'============================================
+		If FillGrid = -1 Then
+			If CurrentJctIndex = 0 Then
+				'Default junction(s)
+				With GRD_PipeData
+					.set_TextMatrix(1, 0, "All")
+					.set_TextMatrix(1, 1, "In")
+					.set_TextMatrix(1, 2, "0")
+					.set_TextMatrix(1, 3, "0")
+				End With
+			Else
+				With GRD_PipeData
+					For Index = 1 To (.Rows - 1)
+						' PipeNumber's sign holds the direction: positive is In, negative is Out.
+						' RowData and column 0 keep only the absolute pipe number.
+						.set_RowData(Index, System.Math.Abs(FormJctObj.PipeNumber(Index)))
+						.set_TextMatrix(Index, 0, ToSTR(System.Math.Abs(FormJctObj.PipeNumber(Index))))
+						If FormJctObj.PipeNumber(Index) > 0 Then
+							.set_TextMatrix(Index, 1, "In")
+						Else
+							.set_TextMatrix(Index, 1, "Out")
+						End If
+						OutIndex = PipeIndexFromTag(FormJctObj.PipeNumber(Index))
+						' A pipe tag that can't be found shows both K factors as 0.
+						If OutIndex = 0 Then
+							.set_TextMatrix(Index, 2, "0")
+							.set_TextMatrix(Index, 3, "0")
+							GRD_PipeData.Text = "0"
+						Else
+							' K factors that are zero or negative are displayed as "0".
+							If FormJctObj.JPresKnown.K_In(Index) > 0 Then
+								.set_TextMatrix(Index, 2, ToSTR(FormJctObj.JPresKnown.K_In(Index)))
+							Else
+								.set_TextMatrix(Index, 2, "0")
+							End If
+							If FormJctObj.JPresKnown.K_Out(Index) > 0 Then
+								.set_TextMatrix(Index, 3, ToSTR(FormJctObj.JPresKnown.K_Out(Index)))
+							Else
+								.set_TextMatrix(Index, 3, "0")
+							End If
+						End If
+					Next Index
+					.set_ColAlignment(0, C1.Win.C1FlexGrid.Classic.AlignmentSettings.flexAlignCenterBottom)
+				End With
+			End If
+			
+			SizeGrid(NRows)
+		End If
+		
+		With FormJctObj
+			NumSaveDAIDs = .NumDesignAlerts
+			' ReDim takes an upper bound, so this gives NumDesignAlerts + 1 slots. The IDs are
+			' stored from index 1 and slot 0 stays unused.
+			ReDim SaveDAIDs(NumSaveDAIDs)
+			For Index = 1 To .NumDesignAlerts
+				SaveDAIDs(Index) = FormJctObj(Index)
+			Next Index
+			'Fill the checked list boxes
+			DesignAlertMgr.FillDesignAlertCheckedList(LST_DesignAlerts, 1, False)
+			For Index = 1 To .NumDesignAlerts
+				' Only alerts with version 2 or higher are checked in the list.
+				If .DesignAlertVersion(Index) >= 2 Then
+					idx = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, .Item(Index))
+					If idx >= 0 Then LST_DesignAlerts.SetItemChecked(idx, True)
+				End If
+			Next Index
+		End With
+		
+		'Load the other common Junction tabs
+		LoadCommonJctData(Me)
+		
+		' Tab indicators are refreshed last, after every tab's data has been loaded.
+		CheckTransientOnTab()
+		CheckOptionalDataOnTab()
+		CheckDesignAlertsOnTab()
+		
+	End Sub
+	
+	Private Sub LoadUnits()
+		If EXE_Mode Then On Error Resume Next
+		Load_Pressure_Units(CMB_PressureUnits)
+		Load_Temperature_Units(CMB_TemperatureUnits)
+		Load_Area_Units(CMB_CdAUnits)
+		Load_ProjectFluids(CMB_Fluid)
+	End Sub
+	
+	Private Sub New_JctLoad()
+		If EXE_Mode Then On Error Resume Next
+		Dim Index As Integer
+		Dim ISource_Renamed As Integer
+		
+		'Junction objects assumed to be empty at this point
+		BTN_Cancel.Enabled = True
+		' LoadFlag stays True until loading ends. ToggleHighlightTwice does nothing while it is
+		' set.
+		LoadFlag = True
+		Popup = 0 'no popup menu active
+		
+		If CurrentJctIndex = 0 Then
+			SetGlblEdt()
+			If FormUsage = specwinUsageEnum.specwinUsageCustomJctReview Then
+				FormJctObj.CopyMeFrom(JctObj(0), 1)
+			Else
+				With FormJctObj
+					.IconIndex = JctObj(0).IconIndex
+					.IconRotation = JctObj(0).IconRotation
+				End With
+				If FormUsage = specwinUsageEnum.specwinUsageGlobalEdit Then
+					' Pipe 0 is added to both the global junction and the form copy, so they have
+					' matching pipe lists.
+					JctObj(0).AddPipe(0, 0, False)
+					FormJctObj.AddPipe(0, 0, False)
+				End If
+			End If
+		Else
+			ISource_Renamed = JctObj(CurrentJctIndex).SetConnectedPipes(True)
+			FormJctObj.CopyMeFrom(JctObj(CurrentJctIndex), 1)
+			TXT_JctNumber.Text = ToSTR(FormJctObj.Number)
+			FormJctObj.JctIndex = CurrentJctIndex
+
+			FormJctObj.SpecificJunctionType.ParentJctIndex = -CurrentJctIndex
+		End If
+		
+		GRD_PipeData.Cols = 4
+		' Concentration balancing is re-enabled only on the heat-transfer branch. Otherwise its
+		' enabled state is left as it was.
+		If IsHeatTransferModeled = False Then
+			CHK_BalanceEnergy.Enabled = False
+		Else
+			CHK_BalanceEnergy.Enabled = True
+			CHK_BalanceConcentration.Enabled = True
+		End If
+		
+		LoadUnits()
+		LoadCustomData(CMB_CustomList, 4)
+		LoadJctsIntoCombo(CMB_SameAs, 4, False, FormJctObj.Number, False, False, True, False)
+
+		'For parent scenarios, add this junction's parent data to the combo
+		Index = ScenarioMgr.FindParentArrayIndex(1, JctObj(CurrentJctIndex).Number)
+		If Index > 0 Then
+			' The entry's item data is the parent array index. SelectedIndex is reset to -1 so the
+			' parent entry is not chosen by default.
+			CMB_SameAs.RENVEVIAListInsert(0, "Parent Junction Data", Index)
+			CMB_SameAs.SelectedIndex = -1
+		End If
+		
+		' Setting this forces Load_PressureJctData to rebuild the pipe grid.
+		FillGrid = -1
+		Load_PressureJctData()
+		GRD_PipeData.Col = 1
+		If FormJctObj.NumberOfPipes > 0 Then
+			GRD_PipeData.Row = 1
+		Else
+			' Row 0 is the header, so focus lands there when there are no pipes.
+			GRD_PipeData.Row = 0
+		End If
+		
+		If (FormUsage = specwinUsageEnum.specwinUsageDataReview) Or (FormUsage = specwinUsageEnum.specwinUsageCustomJctReview) Then
+			SetupReadOnly()
+		Else
+			If ScenarioMgr.ActiveScenario.ReadOnlyScenarioFlag > 0 Then
+				SetupReadOnly()
+			Else
+				If FormUsage = specwinUsageEnum.specwinUsageNormalNoJump Then BTN_Jump.Enabled = False
+			End If
+		End If
+		
+		LoadFlag = False
+		CloseFormFlag = False
+		HighlightOn = CheckHighlight()
+		PressureJctForm_KeyDown(Me, New System.Windows.Forms.KeyEventArgs(System.Windows.Forms.Keys.F2))
+		If Len(TXT_Elevation.Text) = 0 Then
+			SetLastElevationData(CMB_ElevationUnits, TXT_Elevation)
+
+		End If
+
+		System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+	End Sub
+	
+	Private Sub GRD_PipeData_SelChange(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles GRD_PipeData.SelChange
+		If EXE_Mode Then On Error Resume Next
+		' Selection changes are ignored while Popup is -1.
+		If Popup = -1 Then Exit Sub
+		Select Case GRD_PipeData.Col
+			' Columns 2 and 3 hold the K factors.
+			Case 2, 3
+				BTN_MakePipesSame.Text = "Make All Pipes Same &K Factor"
+				BTN_MakePipesSame.Enabled = True
+			Case 4
+				BTN_MakePipesSame.Text = "Ma&ke All Pipes Same Elevation"
+				BTN_MakePipesSame.Enabled = True
+			Case Else
+				BTN_MakePipesSame.Enabled = False
+		End Select
+	End Sub
+	
+	Private Sub SetGlblEdt()
+		'Disable the form elements that can't be edited during a global edit
+		
+		TXT_JctNumber.Text = "" 'No ID number can be entered
+		TXT_JctNumber.Enabled = False
+		LBL_JctNumber.Enabled = False
+		BTN_Jump.Enabled = False
+	End Sub
+	
+	Private Sub SizeGrid(ByVal NRows As Integer)
+		If EXE_Mode Then On Error Resume Next
+		Dim Index As Integer
+		With GRD_PipeData
+			For Index = 0 To .Cols - 1
+				.set_FixedAlignment(Index, C1.Win.C1FlexGrid.Classic.AlignmentSettings.flexAlignCenterBottom)
+				If Index >= .FixedCols Then
+					.set_ColAlignment(Index, C1.Win.C1FlexGrid.Classic.AlignmentSettings.flexAlignCenterBottom)
+				End If
+				' The pipe number and direction columns are read-only.
+				If Index < 2 Then .ColumnCollection(Index).AllowEditing = False
+			Next Index
+			
+			' Row 1 is hidden when it holds no pipe number or pipe 0, which is the placeholder row
+			' of a junction without pipes.
+			If Len(.get_TextMatrix(1, 0)) = 0 Or .get_TextMatrix(1, 0) = "0" Then
+				.set_RowHidden(1, True)
+			Else
+				.set_RowHidden(1, False)
+			End If
+			
+			.set_TextMatrix(0, 0, "Pipe")
+			.set_TextMatrix(0, 1, "Dir.")
+			.set_TextMatrix(0, 2, "K - Flow" & Chr(13) & Chr(10) & "into pipe")
+			.set_TextMatrix(0, 3, "K - Flow" & Chr(13) & Chr(10) & "out of pipe")
+			.AutoSizeCols(0, 0, .Rows - 1, .Cols - 1, 0, AutoSizeFlags.None)
+			.AutoSizeRows(0, 0, .Rows - 1, .Cols - 1, 0, AutoSizeFlags.None)
+			
+			' A vertical scroll bar is shown only for more than four pipe rows.
+			If NRows > 4 Then
+				.ScrollBars = System.Windows.Forms.ScrollBars.Vertical
+			Else
+				.ScrollBars = System.Windows.Forms.ScrollBars.None
+			End If
+		End With
+	End Sub
+	
+	''' <summary>
+	''' F2 is sent twice, and only when loading has finished.
+	''' </summary>
+	Private Sub ToggleHighlightTwice()
+		If LoadFlag = False Then
+			PressureJctForm_KeyDown(Me, New System.Windows.Forms.KeyEventArgs(System.Windows.Forms.Keys.F2))
+			PressureJctForm_KeyDown(Me, New System.Windows.Forms.KeyEventArgs(System.Windows.Forms.Keys.F2))
+		End If
+	End Sub
+End Class

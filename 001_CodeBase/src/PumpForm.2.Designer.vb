@@ -1,0 +1,54 @@
+Partial Class PumpForm
+    Inherits System.Windows.Forms.Form
+
+    Public WithEvents OPT_ControlType_DischargeHead As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_ControlType_MassFlow As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_ControlType_VolumetricFlow As System.Windows.Forms.RadioButton
+    Public WithEvents LBL_ControlFlowTypeSlurry As System.Windows.Forms.Label
+    Public WithEvents LBL_ControlledSetting As System.Windows.Forms.Label
+    Public WithEvents FRM_Control As System.Windows.Forms.GroupBox
+    Public WithEvents TXT_Speed As System.Windows.Forms.TextBox
+    Public WithEvents FRM_Speed As System.Windows.Forms.GroupBox
+    Public WithEvents LBL_Speed As System.Windows.Forms.Label
+    Public WithEvents _FRM_TabFolder_1 As System.Windows.Forms.Panel
+    Public WithEvents TAB_VariableSpeed As C1.Win.C1Command.C1DockingTabPage
+    Public WithEvents TXT_ThermalPercentage As System.Windows.Forms.TextBox
+    Public WithEvents OPT_HeatAddedType_PercentOfInefficiency As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_HeatAddedType_PercentOfIdeal As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_HeatAddedType_UserSpecified As System.Windows.Forms.RadioButton
+    Public WithEvents CMB_ThermalPercentageUnits As CodeBase.RENVEVIAComboBox
+    Public WithEvents FRM_Thermal As System.Windows.Forms.GroupBox
+    Public WithEvents _FRM_TabFolder_2 As System.Windows.Forms.Panel
+    Public WithEvents TAB_Thermal As C1.Win.C1Command.C1DockingTabPage
+    Public WithEvents OPT_EffDerating_EffSameAsHead As System.Windows.Forms.RadioButton
+    Public WithEvents TXT_EffDerating As System.Windows.Forms.TextBox
+    Public WithEvents OPT_EffDerating_UserSpecified As System.Windows.Forms.RadioButton
+    Public WithEvents FRM_EffDerating As System.Windows.Forms.GroupBox
+    Public WithEvents OPT_DeratingMethod_HIStandard As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_DeratingMethod_None As System.Windows.Forms.RadioButton
+    Public WithEvents FRM_DeratingMethod As System.Windows.Forms.GroupBox
+    Public WithEvents CMB_DerateImpellerSizeUnits As CodeBase.RENVEVIAComboBox
+    Public WithEvents TXT_DerateImpellerSize As System.Windows.Forms.TextBox
+    Public WithEvents TXT_DeratePercentFines As System.Windows.Forms.TextBox
+    Public WithEvents OPT_DeratingImpellerLink_LinkToPumpCurve As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_DeratingImpellerLink_Specify As System.Windows.Forms.RadioButton
+    Public WithEvents LBL_DerateImpellerSize As System.Windows.Forms.Label
+    Public WithEvents LBL_DeratePercentFinesUnits As System.Windows.Forms.Label
+    Public WithEvents LBL_DeratePercentFines As System.Windows.Forms.Label
+    Public WithEvents FRM_DeratingData As System.Windows.Forms.GroupBox
+    Public WithEvents _FRM_TabFolder_3 As System.Windows.Forms.Panel
+    Public WithEvents TAB_DeRating As C1.Win.C1Command.C1DockingTabPage
+    Public WithEvents CMB_TorqueUnits As CodeBase.RENVEVIAComboBox
+    Public WithEvents OPT_AbsoluteTransient_Relative As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_AbsoluteTransient_Absolute As System.Windows.Forms.RadioButton
+    Public WithEvents BTN_EditTransGrid_FirstTransient As System.Windows.Forms.Button
+    Public WithEvents CHK_RepeatTransient_FirstTransient As System.Windows.Forms.CheckBox
+    Public WithEvents BTN_ShowGraph_FirstTransient As System.Windows.Forms.Button
+    Public WithEvents PIC_TransientButtonImage_FirstTransient As System.Windows.Forms.PictureBox
+    Public WithEvents GRD_TransientData_FirstTransient As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
+    Public WithEvents FRM_TransientTab_FirstTransient As System.Windows.Forms.Panel
+    Public WithEvents TAB_TransientData_FirstTransient As C1.Win.C1Command.C1DockingTabPage
+    Public WithEvents BTN_EditTransGrid_SecondTransient As System.Windows.Forms.Button
+    Public WithEvents PIC_TransientButtonImage_SecondTransient As System.Windows.Forms.PictureBox
+    Public WithEvents BTN_ShowGraph_SecondTransient As System.Windows.Forms.Button
+End Class

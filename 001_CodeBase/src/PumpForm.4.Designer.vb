@@ -1,0 +1,66 @@
+Partial Class PumpForm
+    Inherits System.Windows.Forms.Form
+#Region "Windows Form Designer generated code "
+    Public WithEvents FRM_Event As System.Windows.Forms.GroupBox
+    Public WithEvents OPT_ApplyTransient_Ignore As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_ApplyTransient_None As System.Windows.Forms.RadioButton
+    Public WithEvents FRM_ApplyTransient As System.Windows.Forms.GroupBox
+    Public WithEvents CMB_TransientModel As AFTComboBox
+    Public WithEvents LBL_TransientModel As System.Windows.Forms.Label
+    Public WithEvents _FRM_TabFolder_4 As System.Windows.Forms.Panel
+    Public WithEvents TAB_Transient As C1.Win.C1Command.C1DockingTabPage
+    Public WithEvents CMB_NumPumps As AFTComboBox
+    Public WithEvents OPT_MultiplePumps_OnePump As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_MultiplePumps_Parallel As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_MultiplePumps_Series As System.Windows.Forms.RadioButton
+    Public WithEvents LBL_NumPumps As System.Windows.Forms.Label
+    Public WithEvents FRM_NumParallelPumps As System.Windows.Forms.GroupBox
+    Public WithEvents TXT_DesignFactorJct As System.Windows.Forms.TextBox
+    Public WithEvents LBL_DesignFactor As System.Windows.Forms.Label
+    Public WithEvents FRM_Design As System.Windows.Forms.GroupBox
+    Public WithEvents CMB_ShaftSizeUnits As AFTComboBox
+    Public WithEvents TXT_ShaftSize As System.Windows.Forms.TextBox
+    Public WithEvents FRM_ShaftSize As System.Windows.Forms.GroupBox
+    Public WithEvents TXT_InitialTemperature As System.Windows.Forms.TextBox
+    Public WithEvents CMB_InitialTemperatureUnits As AFTComboBox
+    Public WithEvents OPT_InitialPressure_Head As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_InitialPressure_Pressure As System.Windows.Forms.RadioButton
+    Public WithEvents CMB_InitialPressureUnits As AFTComboBox
+    Public WithEvents TXT_InitialPressure As System.Windows.Forms.TextBox
+    Public WithEvents LBL_InitialTemperature As System.Windows.Forms.Label
+    Public WithEvents LBL_InitialPressure As System.Windows.Forms.Label
+    Public WithEvents FRM_InitialPressure As System.Windows.Forms.GroupBox
+    Public WithEvents CHK_DisplayNumber As System.Windows.Forms.CheckBox
+    Public WithEvents CHK_DisplayName As System.Windows.Forms.CheckBox
+    Public WithEvents FRM_Display As System.Windows.Forms.GroupBox
+    Public WithEvents CHK_DefaultIconSize As System.Windows.Forms.CheckBox
+    Public WithEvents CMB_IconSize As AFTComboBox
+    Public WithEvents BTN_ChangeIcon As System.Windows.Forms.Button
+    Public WithEvents LBL_IconSize As System.Windows.Forms.Label
+    Public WithEvents IMG_Icon As System.Windows.Forms.PictureBox
+    Public WithEvents FRM_Icon As System.Windows.Forms.GroupBox
+    Public WithEvents OPT_BEPFlow_UserSpecified As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_BEPFlow_Calculated As System.Windows.Forms.RadioButton
+    Public WithEvents TXT_MaxEffFlowRate As System.Windows.Forms.TextBox
+    Public WithEvents CMB_MaxEffFlowRateUnits As AFTComboBox
+    Public WithEvents FRM_BEPFlow As System.Windows.Forms.GroupBox
+    Public WithEvents OPT_HeadCorrection_AssumeFlowAtBEP As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_HeadCorrection_BaseCorrectionOnBEP As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_HeadCorrection_WarmanDerating As System.Windows.Forms.RadioButton
+    Public WithEvents TXT_RatedPumpSpeedRPM As System.Windows.Forms.TextBox
+    Public WithEvents LBL_HeadCorrection As System.Windows.Forms.Label
+    Public WithEvents LBL_RatedPumpSpeedRPM As System.Windows.Forms.Label
+    Public WithEvents FRM_Viscosity As System.Windows.Forms.GroupBox
+    Public WithEvents BTN_EditLossGrid As System.Windows.Forms.Button
+    Public WithEvents CMB_EffPowerUnits As AFTComboBox
+    Public WithEvents PIC_ButtonImage As System.Windows.Forms.PictureBox
+    Public WithEvents GRD_EfficiencyData As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
+    Public WithEvents LBL_EffPowerUnits As System.Windows.Forms.Label
+    Public WithEvents LBL_OptionalColor As System.Windows.Forms.Label
+    Public WithEvents FRM_AddEfficiencyData As System.Windows.Forms.GroupBox
+    Public WithEvents CHK_ViscosityCorrection As System.Windows.Forms.CheckBox
+    Public WithEvents OPT_SpecialCondition_OffWithFlow As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_SpecialCondition_None As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_SpecialCondition_OffNoFlow As System.Windows.Forms.RadioButton
+#End Region
+End Class

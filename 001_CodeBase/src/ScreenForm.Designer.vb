@@ -1,0 +1,54 @@
+Partial Class ScreenForm
+    Inherits System.Windows.Forms.Form
+
+    Public WithEvents LBL_UpstreamPipe As System.Windows.Forms.Label
+    Public WithEvents FRM_Pipes As System.Windows.Forms.GroupBox
+    Public WithEvents CMB_SameAs As AFTComboBox
+    Public WithEvents BTN_Jump As System.Windows.Forms.Button
+    Public WithEvents CMB_Name As AFTComboBox
+    Public WithEvents BTN_OK As System.Windows.Forms.Button
+    Public WithEvents BTN_Cancel As System.Windows.Forms.Button
+    Public WithEvents BTN_Help As System.Windows.Forms.Button
+    Public WithEvents TXT_JctNumber As System.Windows.Forms.TextBox
+    Public WithEvents CMB_CustomList As AFTComboBox
+    Public WithEvents TXT_RestrictedArea As System.Windows.Forms.TextBox
+    Public WithEvents CMB_RestrictedAreaUnits As AFTComboBox
+    Public WithEvents FRM_RestrictedArea As System.Windows.Forms.GroupBox
+    Public WithEvents CMB_BaseAreaType As AFTComboBox
+    Public WithEvents TXT_UserBaseArea As System.Windows.Forms.TextBox
+    Public WithEvents CMB_UserBaseAreaUnits As AFTComboBox
+    Public WithEvents FRM_BaseAreaType As System.Windows.Forms.GroupBox
+    Public WithEvents OPT_ScreenType_User As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_ScreenType_Standard As System.Windows.Forms.RadioButton
+    Public WithEvents CMB_StandardTypeScreens As AFTComboBox
+    Public WithEvents FRM_ScreenType As System.Windows.Forms.GroupBox
+    Public WithEvents TXT_Loss As System.Windows.Forms.TextBox
+    Public WithEvents BTN_Constants As System.Windows.Forms.Button
+    Public WithEvents OPT_Loss_ResistanceCurve As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_Loss_KConstant As System.Windows.Forms.RadioButton
+    Public WithEvents FRM_LossModel As System.Windows.Forms.GroupBox
+    Public WithEvents TXT_R_D As System.Windows.Forms.TextBox
+    Public WithEvents CMB_FlowAreaUnits As AFTComboBox
+    Public WithEvents TXT_FlowArea As System.Windows.Forms.TextBox
+    Public WithEvents LBL_R_D As System.Windows.Forms.Label
+    Public WithEvents LBL_FlowArea As System.Windows.Forms.Label
+    Public WithEvents LBL_AreaRatioUpstreamHeader As System.Windows.Forms.Label
+    Public WithEvents LBL_AreaRatioUpstream As System.Windows.Forms.Label
+    Public WithEvents FRM_ScreenDimensions As System.Windows.Forms.GroupBox
+    Public WithEvents PIC_ButtonImage As System.Windows.Forms.PictureBox
+    Public WithEvents CMB_MultiplierDiameterUnits As AFTComboBox
+    Public WithEvents TXT_Check As System.Windows.Forms.TextBox
+    Public WithEvents BTN_ScaleMultiplier As System.Windows.Forms.Button
+    Public WithEvents BTN_GetNominalID As System.Windows.Forms.Button
+    Public WithEvents GRD_LossMultiplier As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
+    Public WithEvents BTN_EditLossGrid As System.Windows.Forms.Button
+    Public WithEvents LBL_MultiplierDiameterUnits As System.Windows.Forms.Label
+    Public WithEvents LBL_OptionalColor As System.Windows.Forms.Label
+    Public WithEvents TAB_Curve_LossMultipliers As C1.Win.C1Command.C1DockingTabPage
+    Public WithEvents LBL_MaxAxis As System.Windows.Forms.Label
+    Public WithEvents TXT_MaxAxisValue As System.Windows.Forms.TextBox
+    Public WithEvents BTN_UpdateGraph As System.Windows.Forms.Button
+    Public WithEvents TAB_Curve_Graph As C1.Win.C1Command.C1DockingTabPage
+    Public WithEvents GRD_Constants As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
+    Public WithEvents IMG_Equation As System.Windows.Forms.PictureBox
+End Class

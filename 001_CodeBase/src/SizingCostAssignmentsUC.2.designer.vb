@@ -1,0 +1,57 @@
+Partial Class SizingCostAssignmentsUC
+    Inherits System.Windows.Forms.UserControl
+
+    Friend WithEvents GRD_SizeCostAssignments As RENVEVIAGrid
+    Public WithEvents IMG_OptUnSelected As System.Windows.Forms.PictureBox
+    Public WithEvents IMG_OptSelected As System.Windows.Forms.PictureBox
+    Friend WithEvents TAB_Pipes As System.Windows.Forms.TabPage
+    Friend WithEvents TAB_Pumps As System.Windows.Forms.TabPage
+    Friend WithEvents TAB_ControlValves As System.Windows.Forms.TabPage
+    Friend WithEvents TAB_GeneralJunctions As System.Windows.Forms.TabPage
+    Public WithEvents BTN_Select_Special As System.Windows.Forms.Button
+    Public WithEvents BTN_Select_All As System.Windows.Forms.Button
+    Public WithEvents BTN_Select_Invert As System.Windows.Forms.Button
+    Public WithEvents BTN_Select_Workspace As System.Windows.Forms.Button
+    Public WithEvents BTN_Select_None As System.Windows.Forms.Button
+    Public WithEvents PIC_EditGrouping As System.Windows.Forms.PictureBox
+    Public WithEvents BTN_EditGrouping As System.Windows.Forms.Button
+    Public WithEvents PIC_SizeAndCostOptions As System.Windows.Forms.PictureBox
+    Public WithEvents BTN_SizeAndCostOptions As System.Windows.Forms.Button
+    Public WithEvents LBL_ShowSelectedCount As System.Windows.Forms.Label
+    Friend WithEvents mEditGrouping As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents mNewGroup As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mRenameGroup As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mDeleteGroup As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mAddSelectedtoGroup As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mEditGroupingSeparator As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mEditSizeCostOptions As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents mAutoAlwaysInclude As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mAutoSizeChanges As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mDoNotSizeInclude As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mDoNotSizeNotInclude As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CMB_CostGroupEditor As System.Windows.Forms.ComboBox
+    Friend WithEvents Panel1 As RENVEVIAPanel
+    Friend WithEvents pnlHeader As RENVEVIAPanel
+    Friend WithEvents FRM_CostAssignmentButtons As RENVEVIAPanel
+    Public WithEvents BTN_NewGroup As System.Windows.Forms.Button
+    Public WithEvents BTN_RenameGroup As System.Windows.Forms.Button
+    Public WithEvents BTN_MoveSelected As System.Windows.Forms.Button
+    Public WithEvents BTN_DeleteGroup As System.Windows.Forms.Button
+    Friend WithEvents LBL_SizeCostAssignment As System.Windows.Forms.Label
+    Friend WithEvents mGroupNameList As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents LBL_MoveTo As System.Windows.Forms.Label
+    Friend WithEvents ToolStripMenuItem2 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents PIC_MoveSelected As PictureBox
+    Public WithEvents PIC_DeleteGroup As PictureBox
+    Public WithEvents PIC_RenameGroup As PictureBox
+    Friend WithEvents ToolTip1 As ToolTip
+    Friend WithEvents Panel3 As Panel
+    Friend WithEvents Panel4 As Panel
+    Friend WithEvents FRM_ButtonHolder As RENVEVIAPanel
+    Private WithEvents BTN_NoInclude As Button
+    Private WithEvents BTN_AlwaysInclude As Button
+    Private WithEvents BTN_IncludeNoSize As Button
+    Private WithEvents BTN_SizeChanges As Button
+    Private WithEvents FRM_MoveButtonHolder As RENVEVIAPanel
+End Class

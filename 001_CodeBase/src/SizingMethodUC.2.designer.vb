@@ -1,0 +1,53 @@
+Partial Class SizingMethodUC
+    Inherits System.Windows.Forms.UserControl
+
+    Public WithEvents FRM_Parameters As System.Windows.Forms.GroupBox
+    Public WithEvents OPT_Strategy_GeneticAlgorithm As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_Strategy_GradientBased As System.Windows.Forms.RadioButton
+    Public WithEvents BTN_Default As System.Windows.Forms.Button
+    Public WithEvents LBL_OptimizationMethod As System.Windows.Forms.Label
+    Public WithEvents FRM_Optimize As System.Windows.Forms.GroupBox
+    Public WithEvents OPT_Optimize_DoNotOptimize As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_Optimize_Discrete As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_Optimize_CalculateCosts As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_Optimize_Continuous As System.Windows.Forms.RadioButton
+    Friend WithEvents LST_OptimizationMethod As AFTListBox
+    Public WithEvents LBL_Description As System.Windows.Forms.Label
+    Public WithEvents FRM_Print As System.Windows.Forms.GroupBox
+    Friend WithEvents CHK_TextDebug As System.Windows.Forms.CheckBox
+    Friend WithEvents CHK_IPRINT As System.Windows.Forms.CheckBox
+    Public WithEvents CMB_DebugSeparator As CodeBase.AFTComboBox
+    Public WithEvents CMB_IPRINT As CodeBase.AFTComboBox
+    Public WithEvents FRM_Constraints As System.Windows.Forms.GroupBox
+    Public WithEvents TXT_ActiveConstraintTol As System.Windows.Forms.TextBox
+    Public WithEvents LBL_ActiveConstraintTol As System.Windows.Forms.Label
+    Public WithEvents TXT_ViolatedConstraintTol As System.Windows.Forms.TextBox
+    Public WithEvents LBL_ViolatedConstraintTol As System.Windows.Forms.Label
+    Friend WithEvents FRM_GeneticAlgorithmControl As System.Windows.Forms.Panel
+    Public WithEvents FRM_Generations As System.Windows.Forms.GroupBox
+    Friend WithEvents OPT_GAGenerations1 As System.Windows.Forms.RadioButton
+    Friend WithEvents OPT_GAGenerations0 As System.Windows.Forms.RadioButton
+    Public WithEvents TXT_Generations As System.Windows.Forms.TextBox
+    Public WithEvents TXT_GenerationsConsecutive As System.Windows.Forms.TextBox
+    Friend WithEvents FRM_GradientMethodControl As System.Windows.Forms.Panel
+    Public WithEvents FRM_Iterations As System.Windows.Forms.GroupBox
+    Public WithEvents TXT_ConsecutiveSubIterations As System.Windows.Forms.TextBox
+    Public WithEvents LBL_ConsecutiveSubIterations As System.Windows.Forms.Label
+    Public WithEvents TXT_MaxSubIterations As System.Windows.Forms.TextBox
+    Public WithEvents LBL_MaxSubIterations As System.Windows.Forms.Label
+    Public WithEvents TXT_ConsecutiveIterations As System.Windows.Forms.TextBox
+    Public WithEvents LBL_ConsecutiveIterations As System.Windows.Forms.Label
+    Public WithEvents TXT_MaxIterations As System.Windows.Forms.TextBox
+    Public WithEvents LBL_MaxIterations As System.Windows.Forms.Label
+    Public WithEvents FRM_Discrete As System.Windows.Forms.GroupBox
+    Public WithEvents FRM_Penalty As System.Windows.Forms.GroupBox
+    Public WithEvents CMB_DiscretesAroundPenalty As CodeBase.AFTComboBox
+    Public WithEvents LBL_DiscretesAroundPenalty As System.Windows.Forms.Label
+    Public WithEvents TXT_PenaltyParameterMultiplier As System.Windows.Forms.TextBox
+    Public WithEvents LBL_PenaltyParameterMultiplier As System.Windows.Forms.Label
+    Public WithEvents TXT_InitialPenaltyMultiplier As System.Windows.Forms.TextBox
+    Public WithEvents LBL_InitialPenaltyMultiplier As System.Windows.Forms.Label
+    Public WithEvents TXT_MaxBranchAndBoundDesignVars As System.Windows.Forms.TextBox
+    Public WithEvents LBL_MaxBranchAndBoundDesignVars As System.Windows.Forms.Label
+    Public WithEvents FRM_Scaling As System.Windows.Forms.GroupBox
+End Class

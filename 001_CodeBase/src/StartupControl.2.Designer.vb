@@ -1,0 +1,64 @@
+Partial Class StartupControl
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents PNL_Banner As RENVEVIAPanel
+    Friend WithEvents PNL_OpenModel As RENVEVIAPanel
+    Friend WithEvents PNL_OpenModelBanner As RENVEVIAPanel
+    Friend WithEvents BTN_BrowseToFile As System.Windows.Forms.Button
+    Friend WithEvents LBL_OtherFilesHeader As System.Windows.Forms.Label
+    Friend WithEvents LLBL_File3 As System.Windows.Forms.LinkLabel
+    Friend WithEvents LLBL_File2 As System.Windows.Forms.LinkLabel
+    Friend WithEvents LBL_MyFilesHeader As System.Windows.Forms.Label
+    Friend WithEvents LLBL_File1 As System.Windows.Forms.LinkLabel
+    Friend WithEvents LLBL_File5 As System.Windows.Forms.LinkLabel
+    Friend WithEvents LLBL_File4 As System.Windows.Forms.LinkLabel
+    Friend WithEvents BTN_ShowExamples As System.Windows.Forms.Button
+    Friend WithEvents PNL_GettingStarted As RENVEVIAPanel
+    Friend WithEvents LLBL_OnlineTutorials As System.Windows.Forms.LinkLabel
+    Friend WithEvents LBL_QuickStartHeader As System.Windows.Forms.Label
+    Friend WithEvents LLBL_QuickStartEnglish As System.Windows.Forms.LinkLabel
+    Friend WithEvents LBL_UserSetupHeader As System.Windows.Forms.Label
+    Friend WithEvents PNL_GettingStartedBanner As RENVEVIAPanel
+    Friend WithEvents PNL_FastTrack As RENVEVIAPanel
+    Friend WithEvents LBL_WorkingFluidHeader As System.Windows.Forms.Label
+    Friend WithEvents LBL_UnitsHeader As System.Windows.Forms.Label
+    Friend WithEvents PNL_FastTrackBanner As RENVEVIAPanel
+    Friend WithEvents LLBL_CustomSetup As System.Windows.Forms.LinkLabel
+    Friend WithEvents LLBL_LatestRelease As System.Windows.Forms.LinkLabel
+    Friend WithEvents LLBL_QSVideoSI As System.Windows.Forms.LinkLabel
+    Friend WithEvents LLBL_QSVideoEnglish As System.Windows.Forms.LinkLabel
+    Friend WithEvents LLBL_QuickStartSI As System.Windows.Forms.LinkLabel
+    Friend WithEvents OPT_RecentFluid As System.Windows.Forms.RadioButton
+    Friend WithEvents LBL_FluidTemperature As System.Windows.Forms.Label
+    Friend WithEvents FRM_Units As System.Windows.Forms.GroupBox
+    Friend WithEvents OPT_UnitSystem_BothUS As System.Windows.Forms.RadioButton
+    Friend WithEvents OPT_UnitSystem_Metric As System.Windows.Forms.RadioButton
+    Friend WithEvents OPT_UnitSystem_US As System.Windows.Forms.RadioButton
+    Friend WithEvents TXT_Temperature As System.Windows.Forms.TextBox
+    Friend WithEvents CHK_HeatTransfer As System.Windows.Forms.CheckBox
+    Friend WithEvents OPT_Water As System.Windows.Forms.RadioButton
+    Friend WithEvents CHK_SSL As System.Windows.Forms.CheckBox
+    Friend WithEvents CHK_GSC As System.Windows.Forms.CheckBox
+    Friend WithEvents CHK_XTS As System.Windows.Forms.CheckBox
+    Friend WithEvents LBL_ModulesHeader As System.Windows.Forms.Label
+    Friend WithEvents BTN_BuildModel As System.Windows.Forms.Button
+    Friend WithEvents LBL_VerAndDate As System.Windows.Forms.Label
+    Friend WithEvents LBL_CurrentlyUsing As System.Windows.Forms.Label
+    Friend WithEvents BTN_GoToWorkspace As System.Windows.Forms.Button
+    Friend WithEvents CHK_DontShowAgain As System.Windows.Forms.CheckBox
+    Friend WithEvents LBL_VideoHeader As System.Windows.Forms.Label
+    Friend WithEvents LBL_HelpFilesHeader As System.Windows.Forms.Label
+    Friend WithEvents CHK_SetDefaultUnits As System.Windows.Forms.CheckBox
+    Friend WithEvents OPT_NoFluid As System.Windows.Forms.RadioButton
+    Friend WithEvents OPT_UnitSystem_BothMetric As System.Windows.Forms.RadioButton
+    Friend WithEvents CMB_RecentFluids As RENVEVIAComboBox
+    Friend WithEvents CMB_TemperatureUnits As RENVEVIAComboBox
+    Friend WithEvents PNL_FastTrackContainer As System.Windows.Forms.Panel
+    Friend WithEvents PNL_GettingStartedContainer As System.Windows.Forms.Panel
+    Friend WithEvents PNL_OpenModelContainer As System.Windows.Forms.Panel
+    Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
+    Public WithEvents LBL_XTS As System.Windows.Forms.Label
+    Public WithEvents LBL_SSL As System.Windows.Forms.Label
+    Public WithEvents LBL_GSC As System.Windows.Forms.Label
+
+End Class

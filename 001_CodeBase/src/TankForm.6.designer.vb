@@ -1,0 +1,619 @@
+Partial Class TankForm
+	Inherits System.Windows.Forms.Form
+#Region "Windows Form Designer generated code "
+	<System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponentPart3()
+		Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(TankForm))
+		Me.FRM_TransientData.Controls.Add(Me.OPT_AbsoluteTransient_Relative)
+		Me.FRM_TransientData.Controls.Add(Me.OPT_AbsoluteTransient_Absolute)
+		Me.FRM_TransientData.Controls.Add(Me.TAB_TransientData)
+		Me.FRM_TransientData.ForeColor = System.Drawing.SystemColors.ControlText
+		Me.FRM_TransientData.Location = New System.Drawing.Point(354, 37)
+		Me.FRM_TransientData.Name = "FRM_TransientData"
+		Me.FRM_TransientData.Padding = New System.Windows.Forms.Padding(0)
+		Me.FRM_TransientData.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.FRM_TransientData.Size = New System.Drawing.Size(349, 317)
+		Me.FRM_TransientData.TabIndex = 77
+		Me.FRM_TransientData.TabStop = False
+		Me.FRM_TransientData.Text = "Transient Data"
+		Me.OPT_AbsoluteTransient_Relative.BackColor = System.Drawing.SystemColors.Control
+		Me.OPT_AbsoluteTransient_Relative.Cursor = System.Windows.Forms.Cursors.Default
+		Me.OPT_AbsoluteTransient_Relative.ForeColor = System.Drawing.SystemColors.ControlText
+		Me.OPT_AbsoluteTransient_Relative.Location = New System.Drawing.Point(16, 36)
+		Me.OPT_AbsoluteTransient_Relative.Name = "OPT_AbsoluteTransient_Relative"
+		Me.OPT_AbsoluteTransient_Relative.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.OPT_AbsoluteTransient_Relative.Size = New System.Drawing.Size(193, 19)
+		Me.OPT_AbsoluteTransient_Relative.TabIndex = 79
+		Me.OPT_AbsoluteTransient_Relative.TabStop = True
+		Me.OPT_AbsoluteTransient_Relative.Tag = "1"
+		Me.OPT_AbsoluteTransient_Relative.Text = "Relative To Steady-State Val&ue"
+		Me.OPT_AbsoluteTransient_Relative.UseVisualStyleBackColor = False
+		Me.OPT_AbsoluteTransient_Absolute.BackColor = System.Drawing.SystemColors.Control
+		Me.OPT_AbsoluteTransient_Absolute.Cursor = System.Windows.Forms.Cursors.Default
+		Me.OPT_AbsoluteTransient_Absolute.ForeColor = System.Drawing.SystemColors.ControlText
+		Me.OPT_AbsoluteTransient_Absolute.Location = New System.Drawing.Point(16, 17)
+		Me.OPT_AbsoluteTransient_Absolute.Name = "OPT_AbsoluteTransient_Absolute"
+		Me.OPT_AbsoluteTransient_Absolute.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.OPT_AbsoluteTransient_Absolute.Size = New System.Drawing.Size(145, 19)
+		Me.OPT_AbsoluteTransient_Absolute.TabIndex = 78
+		Me.OPT_AbsoluteTransient_Absolute.TabStop = True
+		Me.OPT_AbsoluteTransient_Absolute.Tag = "0"
+		Me.OPT_AbsoluteTransient_Absolute.Text = "Absolute Val&ues"
+		Me.OPT_AbsoluteTransient_Absolute.UseVisualStyleBackColor = False
+		Me.TAB_TransientData.Alignment = System.Windows.Forms.TabAlignment.Bottom
+		Me.TAB_TransientData.Controls.Add(Me.TAB_TransientData_FirstTransient)
+		Me.TAB_TransientData.Controls.Add(Me.TAB_TransientData_SecondTransient)
+		Me.TAB_TransientData.Location = New System.Drawing.Point(16, 59)
+		Me.TAB_TransientData.Name = "TAB_TransientData"
+		Me.TAB_TransientData.Size = New System.Drawing.Size(256, 243)
+		Me.TAB_TransientData.TabIndex = 80
+		Me.TAB_TransientData.TabsSpacing = 0
+		Me.TAB_TransientData.TabStyle = CType(2, C1.Win.C1Command.TabStyleEnum)
+		Me.TAB_TransientData.VisualStyle = CType(12, C1.Win.C1Command.VisualStyle)
+		Me.TAB_TransientData.VisualStyleBase = CType(12, C1.Win.C1Command.VisualStyle)
+		Me.TAB_TransientData_FirstTransient.BackColor = System.Drawing.SystemColors.Control
+		Me.TAB_TransientData_FirstTransient.Controls.Add(Me.FRM_TransientTab_FirstTransient)
+		Me.TAB_TransientData_FirstTransient.Location = New System.Drawing.Point(2, 2)
+		Me.TAB_TransientData_FirstTransient.Name = "TAB_TransientData_FirstTransient"
+		Me.TAB_TransientData_FirstTransient.Size = New System.Drawing.Size(252, 216)
+		Me.TAB_TransientData_FirstTransient.TabIndex = 0
+		Me.TAB_TransientData_FirstTransient.Text = "&First Transient"
+		Me.FRM_TransientTab_FirstTransient.BackColor = System.Drawing.SystemColors.Control
+		Me.FRM_TransientTab_FirstTransient.Controls.Add(Me.PIC_TransientButtonImage_FirstTransient)
+		Me.FRM_TransientTab_FirstTransient.Controls.Add(Me.CHK_RepeatTransient_FirstTransient)
+		Me.FRM_TransientTab_FirstTransient.Controls.Add(Me.BTN_ShowGraph_FirstTransient)
+		Me.FRM_TransientTab_FirstTransient.Controls.Add(Me.GRD_TransientData_FirstTransient)
+		Me.FRM_TransientTab_FirstTransient.Controls.Add(Me.BTN_EditTransGrid_FirstTransient)
+		Me.FRM_TransientTab_FirstTransient.Cursor = System.Windows.Forms.Cursors.Default
+		Me.FRM_TransientTab_FirstTransient.Dock = System.Windows.Forms.DockStyle.Fill
+		Me.FRM_TransientTab_FirstTransient.ForeColor = System.Drawing.SystemColors.ControlText
+		Me.FRM_TransientTab_FirstTransient.Location = New System.Drawing.Point(0, 0)
+		Me.FRM_TransientTab_FirstTransient.Name = "FRM_TransientTab_FirstTransient"
+		Me.FRM_TransientTab_FirstTransient.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.FRM_TransientTab_FirstTransient.Size = New System.Drawing.Size(252, 216)
+		Me.FRM_TransientTab_FirstTransient.TabIndex = 87
+		Me.FRM_TransientTab_FirstTransient.Text = "Frame1"
+		Me.PIC_TransientButtonImage_FirstTransient.BackColor = System.Drawing.SystemColors.Control
+		Me.PIC_TransientButtonImage_FirstTransient.Cursor = System.Windows.Forms.Cursors.Default
+		Me.PIC_TransientButtonImage_FirstTransient.ForeColor = System.Drawing.SystemColors.ControlText
+		Me.PIC_TransientButtonImage_FirstTransient.Image = CType(resources.GetObject("PIC_TransientButtonImage_FirstTransient.Image"), System.Drawing.Image)
+		Me.PIC_TransientButtonImage_FirstTransient.Location = New System.Drawing.Point(65, 170)
+		Me.PIC_TransientButtonImage_FirstTransient.Name = "PIC_TransientButtonImage_FirstTransient"
+		Me.PIC_TransientButtonImage_FirstTransient.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.PIC_TransientButtonImage_FirstTransient.Size = New System.Drawing.Size(13, 10)
+		Me.PIC_TransientButtonImage_FirstTransient.TabIndex = 139
+		Me.PIC_TransientButtonImage_FirstTransient.TabStop = False
+		Me.CHK_RepeatTransient_FirstTransient.BackColor = System.Drawing.SystemColors.Control
+		Me.CHK_RepeatTransient_FirstTransient.Cursor = System.Windows.Forms.Cursors.Default
+		Me.CHK_RepeatTransient_FirstTransient.ForeColor = System.Drawing.SystemColors.ControlText
+		Me.CHK_RepeatTransient_FirstTransient.Location = New System.Drawing.Point(5, 188)
+		Me.CHK_RepeatTransient_FirstTransient.Name = "CHK_RepeatTransient_FirstTransient"
+		Me.CHK_RepeatTransient_FirstTransient.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.CHK_RepeatTransient_FirstTransient.Size = New System.Drawing.Size(117, 22)
+		Me.CHK_RepeatTransient_FirstTransient.TabIndex = 90
+		Me.CHK_RepeatTransient_FirstTransient.Text = "&Repeat Transient"
+		Me.CHK_RepeatTransient_FirstTransient.UseVisualStyleBackColor = False
+		Me.BTN_ShowGraph_FirstTransient.BackColor = System.Drawing.SystemColors.Control
+		Me.BTN_ShowGraph_FirstTransient.Cursor = System.Windows.Forms.Cursors.Default
+		Me.BTN_ShowGraph_FirstTransient.ForeColor = System.Drawing.SystemColors.ControlText
+		Me.BTN_ShowGraph_FirstTransient.Location = New System.Drawing.Point(94, 163)
+		Me.BTN_ShowGraph_FirstTransient.Name = "BTN_ShowGraph_FirstTransient"
+		Me.BTN_ShowGraph_FirstTransient.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.BTN_ShowGraph_FirstTransient.Size = New System.Drawing.Size(93, 21)
+		Me.BTN_ShowGraph_FirstTransient.TabIndex = 89
+		Me.BTN_ShowGraph_FirstTransient.Text = "Sho&w Graph..."
+		Me.BTN_ShowGraph_FirstTransient.UseVisualStyleBackColor = False
+		Me.GRD_TransientData_FirstTransient.ColumnInfo = "10,1,0,0,0,95,Columns:"
+		Me.GRD_TransientData_FirstTransient.Editable = C1.Win.C1FlexGrid.Classic.EditableSettings.flexEDKbdMouse
+		Me.GRD_TransientData_FirstTransient.ExtendLastCol = True
+		Me.GRD_TransientData_FirstTransient.GridColorFixed = System.Drawing.SystemColors.ControlDark
+		Me.GRD_TransientData_FirstTransient.HighLight = C1.Win.C1FlexGrid.HighLightEnum.Never
+		Me.GRD_TransientData_FirstTransient.Location = New System.Drawing.Point(5, 5)
+		Me.GRD_TransientData_FirstTransient.Name = "GRD_TransientData_FirstTransient"
+		Me.GRD_TransientData_FirstTransient.NodeClosedPicture = Nothing
+		Me.GRD_TransientData_FirstTransient.NodeOpenPicture = Nothing
+		Me.GRD_TransientData_FirstTransient.OutlineCol = -1
+		Me.GRD_TransientData_FirstTransient.ShowSortPosition = C1.Win.C1FlexGrid.ShowSortPositionEnum.None
+		Me.GRD_TransientData_FirstTransient.Size = New System.Drawing.Size(242, 155)
+		Me.GRD_TransientData_FirstTransient.TabIndex = 92
+		Me.GRD_TransientData_FirstTransient.TreeColor = System.Drawing.Color.DarkGray
+		Me.BTN_EditTransGrid_FirstTransient.BackColor = System.Drawing.SystemColors.Control
+		Me.BTN_EditTransGrid_FirstTransient.Cursor = System.Windows.Forms.Cursors.Default
+		Me.BTN_EditTransGrid_FirstTransient.ForeColor = System.Drawing.SystemColors.ControlText
+		Me.BTN_EditTransGrid_FirstTransient.Location = New System.Drawing.Point(5, 163)
+		Me.BTN_EditTransGrid_FirstTransient.Name = "BTN_EditTransGrid_FirstTransient"
+		Me.BTN_EditTransGrid_FirstTransient.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.BTN_EditTransGrid_FirstTransient.Size = New System.Drawing.Size(81, 21)
+		Me.BTN_EditTransGrid_FirstTransient.TabIndex = 91
+		Me.BTN_EditTransGrid_FirstTransient.Text = "E&dit Table      "
+		Me.BTN_EditTransGrid_FirstTransient.UseVisualStyleBackColor = False
+		Me.TAB_TransientData_SecondTransient.BackColor = System.Drawing.SystemColors.Control
+		Me.TAB_TransientData_SecondTransient.Controls.Add(Me.FRM_TransientTab_SecondTransient)
+		Me.TAB_TransientData_SecondTransient.Location = New System.Drawing.Point(2, 2)
+		Me.TAB_TransientData_SecondTransient.Name = "TAB_TransientData_SecondTransient"
+		Me.TAB_TransientData_SecondTransient.Size = New System.Drawing.Size(252, 216)
+		Me.TAB_TransientData_SecondTransient.TabIndex = 1
+		Me.TAB_TransientData_SecondTransient.Text = "S&econd Transient"
+		Me.FRM_TransientTab_SecondTransient.BackColor = System.Drawing.SystemColors.Control
+		Me.FRM_TransientTab_SecondTransient.Controls.Add(Me.PIC_TransientButtonImage_SecondTransient)
+		Me.FRM_TransientTab_SecondTransient.Controls.Add(Me.BTN_ShowGraph_SecondTransient)
+		Me.FRM_TransientTab_SecondTransient.Controls.Add(Me.CHK_RepeatTransient_SecondTransient)
+		Me.FRM_TransientTab_SecondTransient.Controls.Add(Me.GRD_TransientData_SecondTransient)
+		Me.FRM_TransientTab_SecondTransient.Controls.Add(Me.BTN_EditTransGrid_SecondTransient)
+		Me.FRM_TransientTab_SecondTransient.Cursor = System.Windows.Forms.Cursors.Default
+		Me.FRM_TransientTab_SecondTransient.Dock = System.Windows.Forms.DockStyle.Fill
+		Me.FRM_TransientTab_SecondTransient.ForeColor = System.Drawing.SystemColors.ControlText
+		Me.FRM_TransientTab_SecondTransient.Location = New System.Drawing.Point(0, 0)
+		Me.FRM_TransientTab_SecondTransient.Name = "FRM_TransientTab_SecondTransient"
+		Me.FRM_TransientTab_SecondTransient.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.FRM_TransientTab_SecondTransient.Size = New System.Drawing.Size(252, 216)
+		Me.FRM_TransientTab_SecondTransient.TabIndex = 81
+		Me.FRM_TransientTab_SecondTransient.Text = "Frame1"
+		Me.PIC_TransientButtonImage_SecondTransient.BackColor = System.Drawing.SystemColors.Control
+		Me.PIC_TransientButtonImage_SecondTransient.Cursor = System.Windows.Forms.Cursors.Default
+		Me.PIC_TransientButtonImage_SecondTransient.ForeColor = System.Drawing.SystemColors.ControlText
+		Me.PIC_TransientButtonImage_SecondTransient.Image = CType(resources.GetObject("PIC_TransientButtonImage_SecondTransient.Image"), System.Drawing.Image)
+		Me.PIC_TransientButtonImage_SecondTransient.Location = New System.Drawing.Point(65, 170)
+		Me.PIC_TransientButtonImage_SecondTransient.Name = "PIC_TransientButtonImage_SecondTransient"
+		Me.PIC_TransientButtonImage_SecondTransient.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.PIC_TransientButtonImage_SecondTransient.Size = New System.Drawing.Size(13, 9)
+		Me.PIC_TransientButtonImage_SecondTransient.TabIndex = 139
+		Me.PIC_TransientButtonImage_SecondTransient.TabStop = False
+		Me.BTN_ShowGraph_SecondTransient.BackColor = System.Drawing.SystemColors.Control
+		Me.BTN_ShowGraph_SecondTransient.Cursor = System.Windows.Forms.Cursors.Default
+		Me.BTN_ShowGraph_SecondTransient.ForeColor = System.Drawing.SystemColors.ControlText
+		Me.BTN_ShowGraph_SecondTransient.Location = New System.Drawing.Point(94, 163)
+		Me.BTN_ShowGraph_SecondTransient.Name = "BTN_ShowGraph_SecondTransient"
+		Me.BTN_ShowGraph_SecondTransient.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.BTN_ShowGraph_SecondTransient.Size = New System.Drawing.Size(93, 21)
+		Me.BTN_ShowGraph_SecondTransient.TabIndex = 83
+		Me.BTN_ShowGraph_SecondTransient.Text = "Sho&w Graph..."
+		Me.BTN_ShowGraph_SecondTransient.UseVisualStyleBackColor = False
+		Me.CHK_RepeatTransient_SecondTransient.BackColor = System.Drawing.SystemColors.Control
+		Me.CHK_RepeatTransient_SecondTransient.Cursor = System.Windows.Forms.Cursors.Default
+		Me.CHK_RepeatTransient_SecondTransient.ForeColor = System.Drawing.SystemColors.ControlText
+		Me.CHK_RepeatTransient_SecondTransient.Location = New System.Drawing.Point(5, 188)
+		Me.CHK_RepeatTransient_SecondTransient.Name = "CHK_RepeatTransient_SecondTransient"
+		Me.CHK_RepeatTransient_SecondTransient.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.CHK_RepeatTransient_SecondTransient.Size = New System.Drawing.Size(120, 22)
+		Me.CHK_RepeatTransient_SecondTransient.TabIndex = 82
+		Me.CHK_RepeatTransient_SecondTransient.Text = "&Repeat Transient"
+		Me.CHK_RepeatTransient_SecondTransient.UseVisualStyleBackColor = False
+		Me.GRD_TransientData_SecondTransient.ColumnInfo = "10,1,0,0,0,95,Columns:"
+		Me.GRD_TransientData_SecondTransient.Editable = C1.Win.C1FlexGrid.Classic.EditableSettings.flexEDKbdMouse
+		Me.GRD_TransientData_SecondTransient.ExtendLastCol = True
+		Me.GRD_TransientData_SecondTransient.GridColorFixed = System.Drawing.SystemColors.ControlDark
+		Me.GRD_TransientData_SecondTransient.HighLight = C1.Win.C1FlexGrid.HighLightEnum.Never
+		Me.GRD_TransientData_SecondTransient.Location = New System.Drawing.Point(5, 5)
+		Me.GRD_TransientData_SecondTransient.Name = "GRD_TransientData_SecondTransient"
+		Me.GRD_TransientData_SecondTransient.NodeClosedPicture = Nothing
+		Me.GRD_TransientData_SecondTransient.NodeOpenPicture = Nothing
+		Me.GRD_TransientData_SecondTransient.OutlineCol = -1
+		Me.GRD_TransientData_SecondTransient.ShowSortPosition = C1.Win.C1FlexGrid.ShowSortPositionEnum.None
+		Me.GRD_TransientData_SecondTransient.Size = New System.Drawing.Size(242, 155)
+		Me.GRD_TransientData_SecondTransient.TabIndex = 86
+		Me.GRD_TransientData_SecondTransient.TreeColor = System.Drawing.Color.DarkGray
+		Me.BTN_EditTransGrid_SecondTransient.BackColor = System.Drawing.SystemColors.Control
+		Me.BTN_EditTransGrid_SecondTransient.Cursor = System.Windows.Forms.Cursors.Default
+		Me.BTN_EditTransGrid_SecondTransient.ForeColor = System.Drawing.SystemColors.ControlText
+		Me.BTN_EditTransGrid_SecondTransient.Location = New System.Drawing.Point(5, 163)
+		Me.BTN_EditTransGrid_SecondTransient.Name = "BTN_EditTransGrid_SecondTransient"
+		Me.BTN_EditTransGrid_SecondTransient.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.BTN_EditTransGrid_SecondTransient.Size = New System.Drawing.Size(81, 21)
+		Me.BTN_EditTransGrid_SecondTransient.TabIndex = 85
+		Me.BTN_EditTransGrid_SecondTransient.Text = "E&dit Table      "
+		Me.BTN_EditTransGrid_SecondTransient.UseVisualStyleBackColor = False
+		Me.FRM_Event.BackColor = System.Drawing.SystemColors.Control
+		Me.FRM_Event.Controls.Add(Me.OPT_StartTransient_DualSequential)
+		Me.FRM_Event.Controls.Add(Me.OPT_StartTransient_Single)
+		Me.FRM_Event.Controls.Add(Me.OPT_StartTransient_Time)
+		Me.FRM_Event.Controls.Add(Me.OPT_StartTransient_DualCyclic)
+		Me.FRM_Event.Controls.Add(Me.TAB_Event)
+		Me.FRM_Event.ForeColor = System.Drawing.SystemColors.ControlText
+		Me.FRM_Event.Location = New System.Drawing.Point(14, 104)
+		Me.FRM_Event.Name = "FRM_Event"
+		Me.FRM_Event.Padding = New System.Windows.Forms.Padding(0)
+		Me.FRM_Event.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.FRM_Event.Size = New System.Drawing.Size(330, 250)
+		Me.FRM_Event.TabIndex = 43
+		Me.FRM_Event.TabStop = False
+		Me.FRM_Event.Text = "Initiation of Transient"
+		Me.OPT_StartTransient_DualSequential.BackColor = System.Drawing.SystemColors.Control
+		Me.OPT_StartTransient_DualSequential.Cursor = System.Windows.Forms.Cursors.Default
+		Me.OPT_StartTransient_DualSequential.ForeColor = System.Drawing.SystemColors.ControlText
+		Me.OPT_StartTransient_DualSequential.Location = New System.Drawing.Point(118, 36)
+		Me.OPT_StartTransient_DualSequential.Name = "OPT_StartTransient_DualSequential"
+		Me.OPT_StartTransient_DualSequential.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.OPT_StartTransient_DualSequential.Size = New System.Drawing.Size(137, 19)
+		Me.OPT_StartTransient_DualSequential.TabIndex = 47
+		Me.OPT_StartTransient_DualSequential.TabStop = True
+		Me.OPT_StartTransient_DualSequential.Tag = "3"
+		Me.OPT_StartTransient_DualSequential.Text = "Dual Event Se&quential"
+		Me.OPT_StartTransient_DualSequential.UseVisualStyleBackColor = False
+		Me.OPT_StartTransient_Single.BackColor = System.Drawing.SystemColors.Control
+		Me.OPT_StartTransient_Single.Cursor = System.Windows.Forms.Cursors.Default
+		Me.OPT_StartTransient_Single.ForeColor = System.Drawing.SystemColors.ControlText
+		Me.OPT_StartTransient_Single.Location = New System.Drawing.Point(22, 36)
+		Me.OPT_StartTransient_Single.Name = "OPT_StartTransient_Single"
+		Me.OPT_StartTransient_Single.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.OPT_StartTransient_Single.Size = New System.Drawing.Size(89, 19)
+		Me.OPT_StartTransient_Single.TabIndex = 46
+		Me.OPT_StartTransient_Single.TabStop = True
+		Me.OPT_StartTransient_Single.Tag = "1"
+		Me.OPT_StartTransient_Single.Text = "&Single Event"
+		Me.OPT_StartTransient_Single.UseVisualStyleBackColor = False
+		Me.OPT_StartTransient_Time.BackColor = System.Drawing.SystemColors.Control
+		Me.OPT_StartTransient_Time.Cursor = System.Windows.Forms.Cursors.Default
+		Me.OPT_StartTransient_Time.ForeColor = System.Drawing.SystemColors.ControlText
+		Me.OPT_StartTransient_Time.Location = New System.Drawing.Point(22, 18)
+		Me.OPT_StartTransient_Time.Name = "OPT_StartTransient_Time"
+		Me.OPT_StartTransient_Time.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.OPT_StartTransient_Time.Size = New System.Drawing.Size(49, 19)
+		Me.OPT_StartTransient_Time.TabIndex = 45
+		Me.OPT_StartTransient_Time.TabStop = True
+		Me.OPT_StartTransient_Time.Tag = "0"
+		Me.OPT_StartTransient_Time.Text = "T&ime"
+		Me.OPT_StartTransient_Time.UseVisualStyleBackColor = False
+		Me.OPT_StartTransient_DualCyclic.BackColor = System.Drawing.SystemColors.Control
+		Me.OPT_StartTransient_DualCyclic.Cursor = System.Windows.Forms.Cursors.Default
+		Me.OPT_StartTransient_DualCyclic.ForeColor = System.Drawing.SystemColors.ControlText
+		Me.OPT_StartTransient_DualCyclic.Location = New System.Drawing.Point(118, 18)
+		Me.OPT_StartTransient_DualCyclic.Name = "OPT_StartTransient_DualCyclic"
+		Me.OPT_StartTransient_DualCyclic.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.OPT_StartTransient_DualCyclic.Size = New System.Drawing.Size(153, 19)
+		Me.OPT_StartTransient_DualCyclic.TabIndex = 44
+		Me.OPT_StartTransient_DualCyclic.TabStop = True
+		Me.OPT_StartTransient_DualCyclic.Tag = "2"
+		Me.OPT_StartTransient_DualCyclic.Text = "Dual Event C&yclic"
+		Me.OPT_StartTransient_DualCyclic.UseVisualStyleBackColor = False
+		Me.TAB_Event.Alignment = System.Windows.Forms.TabAlignment.Bottom
+		Me.TAB_Event.Controls.Add(Me.TAB_Event_FirstEvent)
+		Me.TAB_Event.Controls.Add(Me.TAB_Event_SecondEvent)
+		Me.TAB_Event.Location = New System.Drawing.Point(16, 60)
+		Me.TAB_Event.Name = "TAB_Event"
+		Me.TAB_Event.Size = New System.Drawing.Size(298, 175)
+		Me.TAB_Event.TabIndex = 48
+		Me.TAB_Event.TabsSpacing = 0
+		Me.TAB_Event.TabStyle = CType(2, C1.Win.C1Command.TabStyleEnum)
+		Me.TAB_Event.VisualStyle = CType(12, C1.Win.C1Command.VisualStyle)
+		Me.TAB_Event.VisualStyleBase = CType(12, C1.Win.C1Command.VisualStyle)
+		Me.TAB_Event_FirstEvent.BackColor = System.Drawing.SystemColors.Control
+		Me.TAB_Event_FirstEvent.Controls.Add(Me.FRM_EventTab_FirstEvent)
+		Me.TAB_Event_FirstEvent.Location = New System.Drawing.Point(2, 2)
+		Me.TAB_Event_FirstEvent.Name = "TAB_Event_FirstEvent"
+		Me.TAB_Event_FirstEvent.Size = New System.Drawing.Size(294, 148)
+		Me.TAB_Event_FirstEvent.TabIndex = 0
+		Me.TAB_Event_FirstEvent.Text = "First Event"
+		Me.FRM_EventTab_FirstEvent.BackColor = System.Drawing.SystemColors.Control
+		Me.FRM_EventTab_FirstEvent.Controls.Add(Me.CMB_EventOperator_FirstEvent)
+		Me.FRM_EventTab_FirstEvent.Controls.Add(Me.CMB_EventSecondObject_FirstEvent)
+		Me.FRM_EventTab_FirstEvent.Controls.Add(Me.CMB_EventSecondLocation_FirstEvent)
+		Me.FRM_EventTab_FirstEvent.Controls.Add(Me.CMB_EventFirstObject_FirstEvent)
+		Me.FRM_EventTab_FirstEvent.Controls.Add(Me.CMB_EventFirstLocation_FirstEvent)
+		Me.FRM_EventTab_FirstEvent.Controls.Add(Me.TXT_EventValue_FirstEvent)
+		Me.FRM_EventTab_FirstEvent.Controls.Add(Me.CMB_EventValueUnits_FirstEvent)
+		Me.FRM_EventTab_FirstEvent.Controls.Add(Me.CMB_EventParameter_FirstEvent)
+		Me.FRM_EventTab_FirstEvent.Controls.Add(Me.LBL_Operator_FirstEvent)
+		Me.FRM_EventTab_FirstEvent.Controls.Add(Me.LBL_EventSecondObject_FirstEvent)
+		Me.FRM_EventTab_FirstEvent.Controls.Add(Me.LBL_EventFirstObject_FirstEvent)
+		Me.FRM_EventTab_FirstEvent.Controls.Add(Me.LBL_EventValue_FirstEvent)
+		Me.FRM_EventTab_FirstEvent.Controls.Add(Me.LBL_EventParameter_FirstEvent)
+		Me.FRM_EventTab_FirstEvent.Cursor = System.Windows.Forms.Cursors.Default
+		Me.FRM_EventTab_FirstEvent.Dock = System.Windows.Forms.DockStyle.Fill
+		Me.FRM_EventTab_FirstEvent.ForeColor = System.Drawing.SystemColors.ControlText
+		Me.FRM_EventTab_FirstEvent.Location = New System.Drawing.Point(0, 0)
+		Me.FRM_EventTab_FirstEvent.Name = "FRM_EventTab_FirstEvent"
+		Me.FRM_EventTab_FirstEvent.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.FRM_EventTab_FirstEvent.Size = New System.Drawing.Size(294, 148)
+		Me.FRM_EventTab_FirstEvent.TabIndex = 49
+		Me.CMB_EventOperator_FirstEvent.BackColor = System.Drawing.SystemColors.Window
+		Me.CMB_EventOperator_FirstEvent.Cursor = System.Windows.Forms.Cursors.Default
+		Me.CMB_EventOperator_FirstEvent.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+		Me.CMB_EventOperator_FirstEvent.ForeColor = System.Drawing.SystemColors.WindowText
+		Me.CMB_EventOperator_FirstEvent.Location = New System.Drawing.Point(86, 37)
+		Me.CMB_EventOperator_FirstEvent.Name = "CMB_EventOperator_FirstEvent"
+		Me.CMB_EventOperator_FirstEvent.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.CMB_EventOperator_FirstEvent.Size = New System.Drawing.Size(166, 21)
+		Me.CMB_EventOperator_FirstEvent.TabIndex = 57
+		Me.CMB_EventSecondObject_FirstEvent.BackColor = System.Drawing.SystemColors.Window
+		Me.CMB_EventSecondObject_FirstEvent.Cursor = System.Windows.Forms.Cursors.Default
+		Me.CMB_EventSecondObject_FirstEvent.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+		Me.CMB_EventSecondObject_FirstEvent.ForeColor = System.Drawing.SystemColors.WindowText
+		Me.CMB_EventSecondObject_FirstEvent.Location = New System.Drawing.Point(86, 111)
+		Me.CMB_EventSecondObject_FirstEvent.Name = "CMB_EventSecondObject_FirstEvent"
+		Me.CMB_EventSecondObject_FirstEvent.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.CMB_EventSecondObject_FirstEvent.Size = New System.Drawing.Size(115, 21)
+		Me.CMB_EventSecondObject_FirstEvent.TabIndex = 56
+		Me.CMB_EventSecondLocation_FirstEvent.BackColor = System.Drawing.SystemColors.Window
+		Me.CMB_EventSecondLocation_FirstEvent.Cursor = System.Windows.Forms.Cursors.Default
+		Me.CMB_EventSecondLocation_FirstEvent.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+		Me.CMB_EventSecondLocation_FirstEvent.ForeColor = System.Drawing.SystemColors.WindowText
+		Me.CMB_EventSecondLocation_FirstEvent.Location = New System.Drawing.Point(204, 111)
+		Me.CMB_EventSecondLocation_FirstEvent.Name = "CMB_EventSecondLocation_FirstEvent"
+		Me.CMB_EventSecondLocation_FirstEvent.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.CMB_EventSecondLocation_FirstEvent.Size = New System.Drawing.Size(83, 21)
+		Me.CMB_EventSecondLocation_FirstEvent.TabIndex = 55
+		Me.CMB_EventFirstObject_FirstEvent.BackColor = System.Drawing.SystemColors.Window
+		Me.CMB_EventFirstObject_FirstEvent.Cursor = System.Windows.Forms.Cursors.Default
+		Me.CMB_EventFirstObject_FirstEvent.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+		Me.CMB_EventFirstObject_FirstEvent.ForeColor = System.Drawing.SystemColors.WindowText
+		Me.CMB_EventFirstObject_FirstEvent.Location = New System.Drawing.Point(86, 86)
+		Me.CMB_EventFirstObject_FirstEvent.Name = "CMB_EventFirstObject_FirstEvent"
+		Me.CMB_EventFirstObject_FirstEvent.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.CMB_EventFirstObject_FirstEvent.Size = New System.Drawing.Size(115, 21)
+		Me.CMB_EventFirstObject_FirstEvent.TabIndex = 54
+		Me.CMB_EventFirstLocation_FirstEvent.BackColor = System.Drawing.SystemColors.Window
+		Me.CMB_EventFirstLocation_FirstEvent.Cursor = System.Windows.Forms.Cursors.Default
+		Me.CMB_EventFirstLocation_FirstEvent.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+		Me.CMB_EventFirstLocation_FirstEvent.ForeColor = System.Drawing.SystemColors.WindowText
+		Me.CMB_EventFirstLocation_FirstEvent.Location = New System.Drawing.Point(204, 86)
+		Me.CMB_EventFirstLocation_FirstEvent.Name = "CMB_EventFirstLocation_FirstEvent"
+		Me.CMB_EventFirstLocation_FirstEvent.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.CMB_EventFirstLocation_FirstEvent.Size = New System.Drawing.Size(83, 21)
+		Me.CMB_EventFirstLocation_FirstEvent.TabIndex = 53
+		Me.TXT_EventValue_FirstEvent.AcceptsReturn = True
+		Me.TXT_EventValue_FirstEvent.BackColor = System.Drawing.SystemColors.Window
+		Me.TXT_EventValue_FirstEvent.Cursor = System.Windows.Forms.Cursors.IBeam
+		Me.TXT_EventValue_FirstEvent.ForeColor = System.Drawing.SystemColors.WindowText
+		Me.TXT_EventValue_FirstEvent.Location = New System.Drawing.Point(86, 61)
+		Me.TXT_EventValue_FirstEvent.MaxLength = 0
+		Me.TXT_EventValue_FirstEvent.Name = "TXT_EventValue_FirstEvent"
+		Me.TXT_EventValue_FirstEvent.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.TXT_EventValue_FirstEvent.Size = New System.Drawing.Size(51, 20)
+		Me.TXT_EventValue_FirstEvent.TabIndex = 52
+		Me.CMB_EventValueUnits_FirstEvent.BackColor = System.Drawing.SystemColors.Window
+		Me.CMB_EventValueUnits_FirstEvent.Cursor = System.Windows.Forms.Cursors.Default
+		Me.CMB_EventValueUnits_FirstEvent.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+		Me.CMB_EventValueUnits_FirstEvent.ForeColor = System.Drawing.SystemColors.WindowText
+		Me.CMB_EventValueUnits_FirstEvent.Location = New System.Drawing.Point(140, 61)
+		Me.CMB_EventValueUnits_FirstEvent.Name = "CMB_EventValueUnits_FirstEvent"
+		Me.CMB_EventValueUnits_FirstEvent.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.CMB_EventValueUnits_FirstEvent.Size = New System.Drawing.Size(112, 21)
+		Me.CMB_EventValueUnits_FirstEvent.Sorted = True
+		Me.CMB_EventValueUnits_FirstEvent.TabIndex = 51
+		Me.CMB_EventParameter_FirstEvent.BackColor = System.Drawing.SystemColors.Window
+		Me.CMB_EventParameter_FirstEvent.Cursor = System.Windows.Forms.Cursors.Default
+		Me.CMB_EventParameter_FirstEvent.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+		Me.CMB_EventParameter_FirstEvent.ForeColor = System.Drawing.SystemColors.WindowText
+		Me.CMB_EventParameter_FirstEvent.Location = New System.Drawing.Point(86, 13)
+		Me.CMB_EventParameter_FirstEvent.Name = "CMB_EventParameter_FirstEvent"
+		Me.CMB_EventParameter_FirstEvent.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.CMB_EventParameter_FirstEvent.Size = New System.Drawing.Size(201, 21)
+		Me.CMB_EventParameter_FirstEvent.Sorted = True
+		Me.CMB_EventParameter_FirstEvent.TabIndex = 50
+		Me.LBL_Operator_FirstEvent.BackColor = System.Drawing.Color.Transparent
+		Me.LBL_Operator_FirstEvent.Cursor = System.Windows.Forms.Cursors.Default
+		Me.LBL_Operator_FirstEvent.ForeColor = System.Drawing.SystemColors.ControlText
+		Me.LBL_Operator_FirstEvent.Location = New System.Drawing.Point(9, 41)
+		Me.LBL_Operator_FirstEvent.Name = "LBL_Operator_FirstEvent"
+		Me.LBL_Operator_FirstEvent.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.LBL_Operator_FirstEvent.Size = New System.Drawing.Size(59, 16)
+		Me.LBL_Operator_FirstEvent.TabIndex = 62
+		Me.LBL_Operator_FirstEvent.Text = "Condition:"
+		Me.LBL_EventSecondObject_FirstEvent.BackColor = System.Drawing.Color.Transparent
+		Me.LBL_EventSecondObject_FirstEvent.Cursor = System.Windows.Forms.Cursors.Default
+		Me.LBL_EventSecondObject_FirstEvent.ForeColor = System.Drawing.SystemColors.ControlText
+		Me.LBL_EventSecondObject_FirstEvent.Location = New System.Drawing.Point(9, 115)
+		Me.LBL_EventSecondObject_FirstEvent.Name = "LBL_EventSecondObject_FirstEvent"
+		Me.LBL_EventSecondObject_FirstEvent.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.LBL_EventSecondObject_FirstEvent.Size = New System.Drawing.Size(77, 16)
+		Me.LBL_EventSecondObject_FirstEvent.TabIndex = 61
+		Me.LBL_EventSecondObject_FirstEvent.Text = "Second Pipe:"
+		Me.LBL_EventFirstObject_FirstEvent.BackColor = System.Drawing.Color.Transparent
+		Me.LBL_EventFirstObject_FirstEvent.Cursor = System.Windows.Forms.Cursors.Default
+		Me.LBL_EventFirstObject_FirstEvent.ForeColor = System.Drawing.SystemColors.ControlText
+		Me.LBL_EventFirstObject_FirstEvent.Location = New System.Drawing.Point(9, 90)
+		Me.LBL_EventFirstObject_FirstEvent.Name = "LBL_EventFirstObject_FirstEvent"
+		Me.LBL_EventFirstObject_FirstEvent.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.LBL_EventFirstObject_FirstEvent.Size = New System.Drawing.Size(79, 16)
+		Me.LBL_EventFirstObject_FirstEvent.TabIndex = 60
+		Me.LBL_EventFirstObject_FirstEvent.Text = "Junction:"
+		Me.LBL_EventValue_FirstEvent.BackColor = System.Drawing.Color.Transparent
+		Me.LBL_EventValue_FirstEvent.Cursor = System.Windows.Forms.Cursors.Default
+		Me.LBL_EventValue_FirstEvent.ForeColor = System.Drawing.SystemColors.ControlText
+		Me.LBL_EventValue_FirstEvent.Location = New System.Drawing.Point(9, 65)
+		Me.LBL_EventValue_FirstEvent.Name = "LBL_EventValue_FirstEvent"
+		Me.LBL_EventValue_FirstEvent.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.LBL_EventValue_FirstEvent.Size = New System.Drawing.Size(65, 16)
+		Me.LBL_EventValue_FirstEvent.TabIndex = 59
+		Me.LBL_EventValue_FirstEvent.Text = "Value:"
+		Me.LBL_EventParameter_FirstEvent.BackColor = System.Drawing.Color.Transparent
+		Me.LBL_EventParameter_FirstEvent.Cursor = System.Windows.Forms.Cursors.Default
+		Me.LBL_EventParameter_FirstEvent.ForeColor = System.Drawing.SystemColors.ControlText
+		Me.LBL_EventParameter_FirstEvent.Location = New System.Drawing.Point(9, 17)
+		Me.LBL_EventParameter_FirstEvent.Name = "LBL_EventParameter_FirstEvent"
+		Me.LBL_EventParameter_FirstEvent.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.LBL_EventParameter_FirstEvent.Size = New System.Drawing.Size(89, 16)
+		Me.LBL_EventParameter_FirstEvent.TabIndex = 58
+		Me.LBL_EventParameter_FirstEvent.Text = "Event Type:"
+		Me.TAB_Event_SecondEvent.BackColor = System.Drawing.SystemColors.Control
+		Me.TAB_Event_SecondEvent.Controls.Add(Me.FRM_EventTab_SecondEvent)
+		Me.TAB_Event_SecondEvent.Location = New System.Drawing.Point(2, 2)
+		Me.TAB_Event_SecondEvent.Name = "TAB_Event_SecondEvent"
+		Me.TAB_Event_SecondEvent.Size = New System.Drawing.Size(294, 148)
+		Me.TAB_Event_SecondEvent.TabIndex = 1
+		Me.TAB_Event_SecondEvent.Text = "S&econd Event"
+		Me.FRM_EventTab_SecondEvent.BackColor = System.Drawing.SystemColors.Control
+		Me.FRM_EventTab_SecondEvent.Controls.Add(Me.CMB_EventParameter_SecondEvent)
+		Me.FRM_EventTab_SecondEvent.Controls.Add(Me.CMB_EventValueUnits_SecondEvent)
+		Me.FRM_EventTab_SecondEvent.Controls.Add(Me.TXT_EventValue_SecondEvent)
+		Me.FRM_EventTab_SecondEvent.Controls.Add(Me.CMB_EventFirstLocation_SecondEvent)
+		Me.FRM_EventTab_SecondEvent.Controls.Add(Me.CMB_EventFirstObject_SecondEvent)
+		Me.FRM_EventTab_SecondEvent.Controls.Add(Me.CMB_EventSecondLocation_SecondEvent)
+		Me.FRM_EventTab_SecondEvent.Controls.Add(Me.CMB_EventSecondObject_SecondEvent)
+		Me.FRM_EventTab_SecondEvent.Controls.Add(Me.CMB_EventOperator_SecondEvent)
+		Me.FRM_EventTab_SecondEvent.Controls.Add(Me.LBL_EventParameter_SecondEvent)
+		Me.FRM_EventTab_SecondEvent.Controls.Add(Me.LBL_EventValue_SecondEvent)
+		Me.FRM_EventTab_SecondEvent.Controls.Add(Me.LBL_EventFirstObject_SecondEvent)
+		Me.FRM_EventTab_SecondEvent.Controls.Add(Me.LBL_EventSecondObject_SecondEvent)
+		Me.FRM_EventTab_SecondEvent.Controls.Add(Me.LBL_Operator_SecondEvent)
+		Me.FRM_EventTab_SecondEvent.Cursor = System.Windows.Forms.Cursors.Default
+		Me.FRM_EventTab_SecondEvent.Dock = System.Windows.Forms.DockStyle.Fill
+		Me.FRM_EventTab_SecondEvent.ForeColor = System.Drawing.SystemColors.ControlText
+		Me.FRM_EventTab_SecondEvent.Location = New System.Drawing.Point(0, 0)
+		Me.FRM_EventTab_SecondEvent.Name = "FRM_EventTab_SecondEvent"
+		Me.FRM_EventTab_SecondEvent.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.FRM_EventTab_SecondEvent.Size = New System.Drawing.Size(294, 148)
+		Me.FRM_EventTab_SecondEvent.TabIndex = 63
+		Me.CMB_EventParameter_SecondEvent.BackColor = System.Drawing.SystemColors.Window
+		Me.CMB_EventParameter_SecondEvent.Cursor = System.Windows.Forms.Cursors.Default
+		Me.CMB_EventParameter_SecondEvent.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+		Me.CMB_EventParameter_SecondEvent.ForeColor = System.Drawing.SystemColors.WindowText
+		Me.CMB_EventParameter_SecondEvent.Location = New System.Drawing.Point(86, 13)
+		Me.CMB_EventParameter_SecondEvent.Name = "CMB_EventParameter_SecondEvent"
+		Me.CMB_EventParameter_SecondEvent.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.CMB_EventParameter_SecondEvent.Size = New System.Drawing.Size(201, 21)
+		Me.CMB_EventParameter_SecondEvent.Sorted = True
+		Me.CMB_EventParameter_SecondEvent.TabIndex = 71
+		Me.CMB_EventValueUnits_SecondEvent.BackColor = System.Drawing.SystemColors.Window
+		Me.CMB_EventValueUnits_SecondEvent.Cursor = System.Windows.Forms.Cursors.Default
+		Me.CMB_EventValueUnits_SecondEvent.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+		Me.CMB_EventValueUnits_SecondEvent.ForeColor = System.Drawing.SystemColors.WindowText
+		Me.CMB_EventValueUnits_SecondEvent.Location = New System.Drawing.Point(140, 61)
+		Me.CMB_EventValueUnits_SecondEvent.Name = "CMB_EventValueUnits_SecondEvent"
+		Me.CMB_EventValueUnits_SecondEvent.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.CMB_EventValueUnits_SecondEvent.Size = New System.Drawing.Size(112, 21)
+		Me.CMB_EventValueUnits_SecondEvent.Sorted = True
+		Me.CMB_EventValueUnits_SecondEvent.TabIndex = 70
+		Me.TXT_EventValue_SecondEvent.AcceptsReturn = True
+		Me.TXT_EventValue_SecondEvent.BackColor = System.Drawing.SystemColors.Window
+		Me.TXT_EventValue_SecondEvent.Cursor = System.Windows.Forms.Cursors.IBeam
+		Me.TXT_EventValue_SecondEvent.ForeColor = System.Drawing.SystemColors.WindowText
+		Me.TXT_EventValue_SecondEvent.Location = New System.Drawing.Point(86, 61)
+		Me.TXT_EventValue_SecondEvent.MaxLength = 0
+		Me.TXT_EventValue_SecondEvent.Name = "TXT_EventValue_SecondEvent"
+		Me.TXT_EventValue_SecondEvent.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.TXT_EventValue_SecondEvent.Size = New System.Drawing.Size(51, 20)
+		Me.TXT_EventValue_SecondEvent.TabIndex = 69
+		Me.CMB_EventFirstLocation_SecondEvent.BackColor = System.Drawing.SystemColors.Window
+		Me.CMB_EventFirstLocation_SecondEvent.Cursor = System.Windows.Forms.Cursors.Default
+		Me.CMB_EventFirstLocation_SecondEvent.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+		Me.CMB_EventFirstLocation_SecondEvent.ForeColor = System.Drawing.SystemColors.WindowText
+		Me.CMB_EventFirstLocation_SecondEvent.Location = New System.Drawing.Point(204, 86)
+		Me.CMB_EventFirstLocation_SecondEvent.Name = "CMB_EventFirstLocation_SecondEvent"
+		Me.CMB_EventFirstLocation_SecondEvent.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.CMB_EventFirstLocation_SecondEvent.Size = New System.Drawing.Size(83, 21)
+		Me.CMB_EventFirstLocation_SecondEvent.TabIndex = 68
+		Me.CMB_EventFirstObject_SecondEvent.BackColor = System.Drawing.SystemColors.Window
+		Me.CMB_EventFirstObject_SecondEvent.Cursor = System.Windows.Forms.Cursors.Default
+		Me.CMB_EventFirstObject_SecondEvent.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+		Me.CMB_EventFirstObject_SecondEvent.ForeColor = System.Drawing.SystemColors.WindowText
+		Me.CMB_EventFirstObject_SecondEvent.Location = New System.Drawing.Point(86, 86)
+		Me.CMB_EventFirstObject_SecondEvent.Name = "CMB_EventFirstObject_SecondEvent"
+		Me.CMB_EventFirstObject_SecondEvent.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.CMB_EventFirstObject_SecondEvent.Size = New System.Drawing.Size(115, 21)
+		Me.CMB_EventFirstObject_SecondEvent.TabIndex = 67
+		Me.CMB_EventSecondLocation_SecondEvent.BackColor = System.Drawing.SystemColors.Window
+		Me.CMB_EventSecondLocation_SecondEvent.Cursor = System.Windows.Forms.Cursors.Default
+		Me.CMB_EventSecondLocation_SecondEvent.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+		Me.CMB_EventSecondLocation_SecondEvent.ForeColor = System.Drawing.SystemColors.WindowText
+		Me.CMB_EventSecondLocation_SecondEvent.Location = New System.Drawing.Point(204, 111)
+		Me.CMB_EventSecondLocation_SecondEvent.Name = "CMB_EventSecondLocation_SecondEvent"
+		Me.CMB_EventSecondLocation_SecondEvent.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.CMB_EventSecondLocation_SecondEvent.Size = New System.Drawing.Size(83, 21)
+		Me.CMB_EventSecondLocation_SecondEvent.TabIndex = 66
+		Me.CMB_EventSecondObject_SecondEvent.BackColor = System.Drawing.SystemColors.Window
+		Me.CMB_EventSecondObject_SecondEvent.Cursor = System.Windows.Forms.Cursors.Default
+		Me.CMB_EventSecondObject_SecondEvent.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+		Me.CMB_EventSecondObject_SecondEvent.ForeColor = System.Drawing.SystemColors.WindowText
+		Me.CMB_EventSecondObject_SecondEvent.Location = New System.Drawing.Point(86, 111)
+		Me.CMB_EventSecondObject_SecondEvent.Name = "CMB_EventSecondObject_SecondEvent"
+		Me.CMB_EventSecondObject_SecondEvent.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.CMB_EventSecondObject_SecondEvent.Size = New System.Drawing.Size(115, 21)
+		Me.CMB_EventSecondObject_SecondEvent.TabIndex = 65
+		Me.CMB_EventOperator_SecondEvent.BackColor = System.Drawing.SystemColors.Window
+		Me.CMB_EventOperator_SecondEvent.Cursor = System.Windows.Forms.Cursors.Default
+		Me.CMB_EventOperator_SecondEvent.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+		Me.CMB_EventOperator_SecondEvent.ForeColor = System.Drawing.SystemColors.WindowText
+		Me.CMB_EventOperator_SecondEvent.Location = New System.Drawing.Point(86, 37)
+		Me.CMB_EventOperator_SecondEvent.Name = "CMB_EventOperator_SecondEvent"
+		Me.CMB_EventOperator_SecondEvent.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.CMB_EventOperator_SecondEvent.Size = New System.Drawing.Size(166, 21)
+		Me.CMB_EventOperator_SecondEvent.TabIndex = 64
+		Me.LBL_EventParameter_SecondEvent.BackColor = System.Drawing.Color.Transparent
+		Me.LBL_EventParameter_SecondEvent.Cursor = System.Windows.Forms.Cursors.Default
+		Me.LBL_EventParameter_SecondEvent.ForeColor = System.Drawing.SystemColors.ControlText
+		Me.LBL_EventParameter_SecondEvent.Location = New System.Drawing.Point(9, 17)
+		Me.LBL_EventParameter_SecondEvent.Name = "LBL_EventParameter_SecondEvent"
+		Me.LBL_EventParameter_SecondEvent.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.LBL_EventParameter_SecondEvent.Size = New System.Drawing.Size(89, 16)
+		Me.LBL_EventParameter_SecondEvent.TabIndex = 76
+		Me.LBL_EventParameter_SecondEvent.Text = "Event Type:"
+		Me.LBL_EventValue_SecondEvent.BackColor = System.Drawing.Color.Transparent
+		Me.LBL_EventValue_SecondEvent.Cursor = System.Windows.Forms.Cursors.Default
+		Me.LBL_EventValue_SecondEvent.ForeColor = System.Drawing.SystemColors.ControlText
+		Me.LBL_EventValue_SecondEvent.Location = New System.Drawing.Point(9, 65)
+		Me.LBL_EventValue_SecondEvent.Name = "LBL_EventValue_SecondEvent"
+		Me.LBL_EventValue_SecondEvent.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.LBL_EventValue_SecondEvent.Size = New System.Drawing.Size(65, 16)
+		Me.LBL_EventValue_SecondEvent.TabIndex = 75
+		Me.LBL_EventValue_SecondEvent.Text = "Value:"
+		Me.LBL_EventFirstObject_SecondEvent.BackColor = System.Drawing.Color.Transparent
+		Me.LBL_EventFirstObject_SecondEvent.Cursor = System.Windows.Forms.Cursors.Default
+		Me.LBL_EventFirstObject_SecondEvent.ForeColor = System.Drawing.SystemColors.ControlText
+		Me.LBL_EventFirstObject_SecondEvent.Location = New System.Drawing.Point(9, 90)
+		Me.LBL_EventFirstObject_SecondEvent.Name = "LBL_EventFirstObject_SecondEvent"
+		Me.LBL_EventFirstObject_SecondEvent.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.LBL_EventFirstObject_SecondEvent.Size = New System.Drawing.Size(80, 16)
+		Me.LBL_EventFirstObject_SecondEvent.TabIndex = 74
+		Me.LBL_EventFirstObject_SecondEvent.Text = "Junction:"
+		Me.LBL_EventSecondObject_SecondEvent.BackColor = System.Drawing.Color.Transparent
+		Me.LBL_EventSecondObject_SecondEvent.Cursor = System.Windows.Forms.Cursors.Default
+		Me.LBL_EventSecondObject_SecondEvent.ForeColor = System.Drawing.SystemColors.ControlText
+		Me.LBL_EventSecondObject_SecondEvent.Location = New System.Drawing.Point(9, 115)
+		Me.LBL_EventSecondObject_SecondEvent.Name = "LBL_EventSecondObject_SecondEvent"
+		Me.LBL_EventSecondObject_SecondEvent.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.LBL_EventSecondObject_SecondEvent.Size = New System.Drawing.Size(77, 16)
+		Me.LBL_EventSecondObject_SecondEvent.TabIndex = 73
+		Me.LBL_EventSecondObject_SecondEvent.Text = "Second Pipe:"
+		Me.LBL_Operator_SecondEvent.BackColor = System.Drawing.Color.Transparent
+		Me.LBL_Operator_SecondEvent.Cursor = System.Windows.Forms.Cursors.Default
+		Me.LBL_Operator_SecondEvent.ForeColor = System.Drawing.SystemColors.ControlText
+		Me.LBL_Operator_SecondEvent.Location = New System.Drawing.Point(9, 41)
+		Me.LBL_Operator_SecondEvent.Name = "LBL_Operator_SecondEvent"
+		Me.LBL_Operator_SecondEvent.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.LBL_Operator_SecondEvent.Size = New System.Drawing.Size(59, 16)
+		Me.LBL_Operator_SecondEvent.TabIndex = 72
+		Me.LBL_Operator_SecondEvent.Text = "Condition:"
+		Me.FRM_ApplyTransient.BackColor = System.Drawing.SystemColors.Control
+		Me.FRM_ApplyTransient.Controls.Add(Me.OPT_ApplyTransient_Ignore)
+		Me.FRM_ApplyTransient.Controls.Add(Me.OPT_ApplyTransient_None)
+		Me.FRM_ApplyTransient.ForeColor = System.Drawing.SystemColors.ControlText
+		Me.FRM_ApplyTransient.Location = New System.Drawing.Point(14, 37)
+		Me.FRM_ApplyTransient.Name = "FRM_ApplyTransient"
+		Me.FRM_ApplyTransient.Padding = New System.Windows.Forms.Padding(0)
+		Me.FRM_ApplyTransient.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.FRM_ApplyTransient.Size = New System.Drawing.Size(330, 63)
+		Me.FRM_ApplyTransient.TabIndex = 40
+		Me.FRM_ApplyTransient.TabStop = False
+		Me.FRM_ApplyTransient.Text = "Transient Special Condition"
+		Me.OPT_ApplyTransient_Ignore.BackColor = System.Drawing.SystemColors.Control
+		Me.OPT_ApplyTransient_Ignore.Cursor = System.Windows.Forms.Cursors.Default
+		Me.OPT_ApplyTransient_Ignore.ForeColor = System.Drawing.SystemColors.ControlText
+		Me.OPT_ApplyTransient_Ignore.Location = New System.Drawing.Point(11, 36)
+		Me.OPT_ApplyTransient_Ignore.Name = "OPT_ApplyTransient_Ignore"
+		Me.OPT_ApplyTransient_Ignore.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.OPT_ApplyTransient_Ignore.Size = New System.Drawing.Size(129, 19)
+		Me.OPT_ApplyTransient_Ignore.TabIndex = 42
+		Me.OPT_ApplyTransient_Ignore.TabStop = True
+		Me.OPT_ApplyTransient_Ignore.Tag = "1"
+		Me.OPT_ApplyTransient_Ignore.Text = "I&gnore Transient Data"
+		Me.OPT_ApplyTransient_Ignore.UseVisualStyleBackColor = False
+		Me.OPT_ApplyTransient_None.BackColor = System.Drawing.SystemColors.Control
+		Me.OPT_ApplyTransient_None.Cursor = System.Windows.Forms.Cursors.Default
+		Me.OPT_ApplyTransient_None.ForeColor = System.Drawing.SystemColors.ControlText
+		Me.OPT_ApplyTransient_None.Location = New System.Drawing.Point(11, 17)
+		Me.OPT_ApplyTransient_None.Name = "OPT_ApplyTransient_None"
+		Me.OPT_ApplyTransient_None.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.OPT_ApplyTransient_None.Size = New System.Drawing.Size(121, 19)
+		Me.OPT_ApplyTransient_None.TabIndex = 41
+		Me.OPT_ApplyTransient_None.TabStop = True
+		Me.OPT_ApplyTransient_None.Tag = "0"
+		Me.OPT_ApplyTransient_None.Text = "&None"
+		Me.OPT_ApplyTransient_None.UseVisualStyleBackColor = False
+		Me.CMB_TransientModel.BackColor = System.Drawing.SystemColors.Window
+		Me.CMB_TransientModel.Cursor = System.Windows.Forms.Cursors.Default
+		Me.CMB_TransientModel.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+		Me.CMB_TransientModel.ForeColor = System.Drawing.SystemColors.WindowText
+	End Sub
+#End Region
+End Class

@@ -1,0 +1,105 @@
+Imports System.Drawing.Drawing2D
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> Partial Friend Class VisualOptionsForm
+    Inherits System.Windows.Forms.Form
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+    Public ToolTip1 As System.Windows.Forms.ToolTip
+    ''' <summary>
+    ''' Because the class is Friend, these Public fields are still reachable only within this
+    ''' assembly. WithEvents is what lets Handles clauses attach, so dropping it breaks every
+    ''' handler that names the control.
+    ''' </summary>
+    Public WithEvents BTN_SetAsDefault As System.Windows.Forms.Button
+    Public WithEvents BTN_UserDefault As System.Windows.Forms.Button
+    Public WithEvents CHK_AutoRefresh As System.Windows.Forms.CheckBox
+    Public WithEvents PIC_ButtonImage As System.Windows.Forms.PictureBox
+    Public WithEvents OPT_InputOutput_TransientOutput As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_InputOutput_Output As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_InputOutput_Input As System.Windows.Forms.RadioButton
+    Public WithEvents FRM_InputOutputMode As System.Windows.Forms.GroupBox
+    Public WithEvents CHK_DB As System.Windows.Forms.CheckBox
+    Public WithEvents BTN_DefaultLocation As System.Windows.Forms.Button
+    Public WithEvents BTN_Help As System.Windows.Forms.Button
+    Friend WithEvents GroupBoxDataOptions As System.Windows.Forms.GroupBox
+
+    Private SaveVisualOutput As GRAPHICS.VisualPrefInfo
+
+    ''' <summary>
+    ''' Public so code outside the form can read or set them. They start False on every new
+    ''' instance.
+    ''' </summary>
+    Public RENVEVIAComboBoxesInitialized As Boolean = False
+    Public RENVEVIAListBoxesInitialized As Boolean = False
+
+    Dim RefreshCheckBox As Integer
+    Dim CheckedByUser As Integer
+    Dim ActiveColor As Integer
+    Dim ActiveMap As Integer
+    Dim InOutType As Integer
+
+    Dim NumMaps As Integer
+    ''' <summary>
+    ''' These arrays are Nothing until ReDim gives them a size. Reading Length or an element before
+    ''' then throws NullReferenceException.
+    ''' </summary>
+    Dim ColorMapValue() As Single
+    Dim ColorMapOperator() As Integer
+    Dim ColorMapColor() As Integer
+    ''' <summary>
+    ''' VB array bounds are upper bounds, so Oper(4) has five slots, indices 0 to 4.
+    ''' </summary>
+    Dim Oper(4) As String
+    ''' <summary>
+    ''' Likewise FontArray(3) has four slots, indices 0 to 3.
+    ''' </summary>
+    Dim FontArray(3) As Font
+
+    Dim ResetDBFlag As Integer
+    Dim LoadFlag As Boolean
+    ''' <summary>
+    ''' Single keeps about seven significant digits, so a value like 1234.5678 is held as roughly
+    ''' 1234.568.
+    ''' </summary>
+    Dim Max As Single = 0.0
+    Dim Min As Single = 0.0
+    Dim MaxForDigits As Single = 0.0
+    Dim MinForDigits As Single = 0.0
+
+    ''' <summary>
+    ''' With Just My Code on, the debugger steps over this constructor.
+    ''' </summary>
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Public Sub New()
+        ' Field initializers, such as the False flags and the zero Max and Min, run right after
+        ' this call and before InitializeComponent. So they already hold their values when the
+        ' controls are built.
+        MyBase.New()
+        'This call is required by the Windows Form Designer.
+        InitializeComponent()
+
+        'Initialize the controls
+        InitListControls(Me)
+        ' Set after InitializeComponent so it overrides any colour assigned there. ForeColor is
+        ' ambient, so child controls without their own ForeColor follow the current Windows text
+        ' colour.
+        Me.ForeColor = SystemColors.WindowText
+    End Sub
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal Disposing As Boolean)
+        ' Disposing is False when called from the finalizer, and managed objects must only be
+        ' released on the True path.
+        If Disposing Then
+            ' components is Nothing when no designer component was added to the container.
+            If Not components Is Nothing Then
+                components.Dispose()
+            End If
+        End If
+        ' Always called, whether Disposing is True or False, so the base form still releases its
+        ' window and child controls.
+        MyBase.Dispose(Disposing)
+    End Sub
+
+End Class

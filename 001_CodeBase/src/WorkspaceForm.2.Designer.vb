@@ -1,0 +1,65 @@
+Partial Class WorkspaceForm
+    Inherits System.Windows.Forms.Form
+
+    Public WithEvents _IMG_Junction_0 As System.Windows.Forms.PictureBox
+    Friend WithEvents DiagramWS As CodeBase.RENVEVIADiagram
+    Friend WithEvents panelAlign As System.Windows.Forms.Panel
+    Public WithEvents OPT_JctLabLoc_TopRight As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_JctLabLoc_BottomRight As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_JctLabLoc_Bottom As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_JctLabLoc_BottomLeft As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_JctLabLoc_Left As System.Windows.Forms.RadioButton
+    Public WithEvents IMG_JctLab As System.Windows.Forms.PictureBox
+    Public WithEvents OPT_JctLabLoc_Top As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_JctLabLoc_Right As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_JctLabLoc_TopLeft As System.Windows.Forms.RadioButton
+    Friend WithEvents ToolStrip1 As System.Windows.Forms.ToolStrip
+    Friend WithEvents PanelZoomCustom As System.Windows.Forms.Panel
+    Friend WithEvents txtZoom As System.Windows.Forms.TextBox
+    Friend WithEvents lblSize As System.Windows.Forms.Label
+    Friend WithEvents tbZoom As System.Windows.Forms.TrackBar
+    Friend WithEvents C1DockingTab1 As C1.Win.C1Command.C1DockingTab
+    Friend WithEvents C1DockingTabPage1 As C1.Win.C1Command.C1DockingTabPage
+    Friend WithEvents Splitter1 As System.Windows.Forms.Splitter
+    Friend WithEvents RenveviaPanel1 As CodeBase.RENVEVIAPanel
+    Friend WithEvents TooltipTools As C1.Win.C1SuperTooltip.C1SuperTooltip
+    Friend WithEvents IMGToolbox01 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents IMGToolbox02 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents IMGToolbox03 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents IMGToolbox04 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents IMGToolbox05 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents IMGToolbox06 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents IMGToolbox07 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents IMGToolbox08 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents IMGToolbox09 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents IMGToolbox10 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents IMGToolbox11 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents IMGToolbox12 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents IMGToolbox13 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents IMGToolbox14 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents IMGToolbox15 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents IMGToolbox16 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents IMGToolbox17 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents IMGToolbox18 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents IMGToolbox19 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents IMGToolbox20 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents IMGToolbox21 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents IMGToolbox22 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents IMGToolbox23 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents IMGToolbox24 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents IMGToolbox25 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents IMGToolbox26 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents IMGToolbox27 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents TooltipLabel As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents ToolboxPipe As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolboxAnnotation As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tbFloat As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents TimerRightMouseDown As System.Windows.Forms.Timer
+    Friend WithEvents cmDock As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents LeftToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FloatToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RightToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmToolbar As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents SetAsDefaultToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+
+End Class

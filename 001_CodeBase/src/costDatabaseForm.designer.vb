@@ -1,0 +1,56 @@
+Partial Class CostDatabaseForm
+    Inherits System.Windows.Forms.Form
+
+    Public WithEvents GRD_GlobalMultipliers As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
+    Public WithEvents LBL_Global As System.Windows.Forms.Label
+    Public WithEvents LBL_CostType As System.Windows.Forms.Label
+    Public WithEvents LBL_Association As System.Windows.Forms.Label
+    Public WithEvents LBL_MonetaryUnit As System.Windows.Forms.Label
+    Public WithEvents LBL_Description As System.Windows.Forms.Label
+    Public WithEvents LBL_Notes As System.Windows.Forms.Label
+    Public WithEvents LBL_CostFilename2 As System.Windows.Forms.Label
+    Public WithEvents LBL_EngineeringFilename2 As System.Windows.Forms.Label
+    Public WithEvents LBL_EngineeringDescription2 As System.Windows.Forms.Label
+    Public WithEvents LBL_EngineeringDescription As System.Windows.Forms.Label
+    Public WithEvents LBL_EngineeringFilename As System.Windows.Forms.Label
+    Public WithEvents LBL_CostFilename As System.Windows.Forms.Label
+    Public WithEvents _FRM_TabFolder_0 As System.Windows.Forms.Panel
+    Public WithEvents TAB_General As C1.Win.C1Command.C1DockingTabPage
+    Public WithEvents BTN_ExpandTree_PipeMaterials As System.Windows.Forms.Button
+    Public WithEvents BTN_CollapseTree_PipeMaterials As System.Windows.Forms.Button
+    Public WithEvents BTN_ExpandNode_PipeMaterials As System.Windows.Forms.Button
+    Public WithEvents OPT_Sort_MaterialSizeType As System.Windows.Forms.RadioButton
+    Public WithEvents OPT_Sort_MaterialTypeSize As System.Windows.Forms.RadioButton
+    Public WithEvents FRM_Sort As System.Windows.Forms.GroupBox
+    Public WithEvents GRD_MaterialCosts As RENVEVIAGrid
+    Public WithEvents BTN_DeleteMaterialCost As System.Windows.Forms.Button
+    Public WithEvents BTN_NewMaterialCost As System.Windows.Forms.Button
+    Public WithEvents LBL_Diameter As System.Windows.Forms.Label
+    Public WithEvents LBL_CurrentPipe As System.Windows.Forms.Label
+    Public WithEvents LBL_MSTHeader As System.Windows.Forms.Label
+    Public WithEvents _FRM_TabFolder_1 As System.Windows.Forms.Panel
+    Public WithEvents TAB_PipeMaterials As C1.Win.C1Command.C1DockingTabPage
+    Public WithEvents BTN_ExpandTree_Junctions As System.Windows.Forms.Button
+    Public WithEvents BTN_CollapseTree_Junctions As System.Windows.Forms.Button
+    Public WithEvents BTN_ExpandNode_Junctions As System.Windows.Forms.Button
+    Public WithEvents BTN_JctEngData As System.Windows.Forms.Button
+    Public WithEvents BTN_NewJctCost As System.Windows.Forms.Button
+    Public WithEvents BTN_DeleteJctCost As System.Windows.Forms.Button
+    Public WithEvents GRD_JctCosts As RENVEVIAGrid
+    Public WithEvents LBL_CurrentJunction As System.Windows.Forms.Label
+    Public WithEvents LBL_JctList As System.Windows.Forms.Label
+    Public WithEvents _FRM_TabFolder_2 As System.Windows.Forms.Panel
+    Public WithEvents TAB_Junctions As C1.Win.C1Command.C1DockingTabPage
+    Public WithEvents BTN_ExpandTree_FittingsLosses As System.Windows.Forms.Button
+    Public WithEvents BTN_CollapseTree_FittingsLosses As System.Windows.Forms.Button
+    Public WithEvents BTN_ExpandNode_FittingsLosses As System.Windows.Forms.Button
+    Public WithEvents BTN_DeleteAddLossCost As System.Windows.Forms.Button
+    Public WithEvents BTN_NewAddLossCost As System.Windows.Forms.Button
+    Public WithEvents LBL_Abbreviations_Miller As System.Windows.Forms.Label
+    Public WithEvents LBL_Abbreviations_Crane As System.Windows.Forms.Label
+    Public WithEvents LBL_Abbreviations_Degrees As System.Windows.Forms.Label
+    Public WithEvents LBL_Abbreviations_AreaRatio As System.Windows.Forms.Label
+    Public WithEvents LBL_Abbreviations_PctOpen As System.Windows.Forms.Label
+    Public WithEvents LBL_Abbreviations_Diameter As System.Windows.Forms.Label
+    Public WithEvents LBL_Abbreviations_Abbreviations As System.Windows.Forms.Label
+End Class

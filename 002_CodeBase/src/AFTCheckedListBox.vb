@@ -1,0 +1,266 @@
+Imports System.Windows.Forms
+Imports System.ComponentModel
+Imports System.Math
+
+''' <summary>
+''' Checked list box with the same binding rules as AFTComboBox. It adds check and uncheck by
+''' name or value, and deletion of the selected or checked entries.
+''' </summary>
+Friend Class AFTCheckedListBox
+    Inherits CheckedListBox
+    Implements AFTListControl
+
+
+    Private mAFTDefaultValue As Integer
+    Private mAFTDefaultNAme As String
+    Private mAFTList As BindingList(Of AFTListItem) = New BindingList(Of AFTListItem)
+
+    Private BindStarted As Boolean = False
+
+    Friend Sub BindEnd() Implements AFTListControl.BindEnd
+        DataSource = mAFTList
+    End Sub
+    Friend Sub BindStart() Implements AFTListControl.BindStart
+        DataSource = Nothing
+        mAFTList = New BindingList(Of AFTListItem)
+        mAFTList.AllowNew = True
+        mAFTList.AllowRemove = True
+        mAFTList.RaiseListChangedEvents = True
+        mAFTList.AllowEdit = True
+        Me.FormattingEnabled = True
+        DisplayMember = "Name"
+        ValueMember = "Value"
+        BindStarted = True
+    End Sub
+    Friend Sub BindEnum(ByVal enumType As Type)
+        Dim arrNames() As String = [Enum].GetNames(enumType)
+        Dim arrValues As Array = [Enum].GetValues(enumType)
+
+        BindStart()
+
+        For i As Integer = 0 To arrNames.Length - 1
+            AFTList.Add(New AFTListItem(arrNames(i), CInt(arrValues.GetValue(i))))
+        Next
+
+        BindEnd()
+
+    End Sub
+    <Browsable(False)>
+    Friend ReadOnly Property AFTList() As BindingList(Of AFTListItem)
+        Get
+            If BindStarted = False Then Debugger.Break()
+            Return mAFTList
+        End Get
+    End Property
+    Friend Sub AFTListAdd(ByVal Name As String, ByVal value As Integer)
+        AFTList.Add(New AFTListItem(Name, value))
+    End Sub
+    Friend Sub AFTListInsert(ByVal LineNum As Integer, ByVal Name As String, ByVal value As Integer)
+        AFTList.Insert(LineNum, New AFTListItem(Name, value))
+    End Sub
+    Public Function AFTListGetIndex(ByVal value As Integer) As Integer
+
+        For i = 0 To Items.Count - 1
+            If CType(Items(i), AFTListItem).Value = value Then
+                Return i
+            End If
+        Next
+        Return -1
+    End Function
+    Public Function AFTListGetIndex(ByVal name As String) As Integer
+
+        For i = 0 To Items.Count - 1
+            If CType(Items(i), AFTListItem).Name = name Then
+                Return i
+            End If
+        Next
+        Return -1
+    End Function
+    Public Function AFTListGetValue(ByVal name As String) As Integer
+
+        For i = 0 To Items.Count - 1
+            If ToUpperAFT(CType(Items(i), AFTListItem).Name).Trim = ToUpperAFT(name).Trim Then
+                Return CType(Items(i), AFTListItem).Value
+            End If
+        Next
+        Return -1
+    End Function
+    Friend Sub AFTListSetSelectedItem(ByVal name As String)
+
+        For i = 0 To Items.Count - 1
+            If ToUpperAFT(name).Trim = ToUpperAFT(CType(Items(i), AFTListItem).Name).Trim Then
+                Me.SelectedItem = Items(i)
+                Exit For
+            Else
+                'set selected item to top of list b/c something MUST be selected
+                Me.SelectedItem = Items(0)
+            End If
+        Next
+
+    End Sub
+
+    Friend Sub AFTListSetSelectedItem(ByVal value As Integer)
+
+        For i = 0 To Items.Count - 1
+            If value = CType(Items(i), AFTListItem).Value Then
+                Me.SelectedItem = Items(i)
+                Exit For
+            Else
+                'set selected item to top of list b/c something MUST be selected
+                Me.SelectedItem = Items(0)
+            End If
+        Next
+
+    End Sub
+
+
+    ''' <summary>
+    ''' Matching ignores case and surrounding spaces, and only the first match changes. With no
+    ''' match, no check state changes.
+    ''' </summary>
+    Friend Sub AFTListSetCheckedItem(ByVal name As String, ByVal checked As Boolean)
+
+        For i = 0 To Items.Count - 1
+            If ToUpperAFT(name).Trim = ToUpperAFT(CType(Items(i), AFTListItem).Name).Trim Then
+                Me.SetItemChecked(i, checked)
+                Exit For
+            End If
+        Next
+
+    End Sub
+
+    ''' <summary>
+    ''' Only the first entry with this value changes, and a value that is not present changes
+    ''' nothing.
+    ''' </summary>
+    Friend Sub AFTListSetCheckedItem(ByVal value As Integer, ByVal checked As Boolean)
+
+        'control the checked items
+        'used for visual control
+        'list must be bound to a listitem
+        For i = 0 To Items.Count - 1
+            If value = CType(Items(i), AFTListItem).Value Then
+                SetItemChecked(i, checked)
+                Exit For
+            End If
+        Next
+
+    End Sub
+
+
+    Public Function AFTListItemDataIsSelected(ByRef Item1 As Integer) As Boolean
+        For liPos = 0 To SelectedItems.Count - 1
+            If CType(SelectedItems.Item(liPos), AFTListItem).Value = Item1 Then
+                Return True
+            End If
+        Next
+        Return Not True
+    End Function
+    ''' <summary>
+    ''' Looks at the check state, not the selection.
+    ''' </summary>
+    Public Function AFTListItemDataIsChecked(ByRef Item1 As Integer) As Boolean
+        'check the items
+
+
+        For Each mAFTListItem As AFTListItem In CheckedItems
+            If mAFTListItem.Value = Item1 Then
+                Return True
+            End If
+        Next
+
+        Return False
+    End Function
+
+    ''''Visual is checked...NOT ACCURATE for VALUES
+    Public Function AFTListItemDataIsChecked(ByRef ItemText As String) As Boolean
+        'check the items
+        For Each mAFTListItem As AFTListItem In CheckedItems
+            ' ToString returns the raw Name, so this match is exact, case-sensitive and
+            ' untrimmed.
+            If mAFTListItem.ToString = ItemText Then
+                Return True
+            End If
+        Next
+
+        Return False
+    End Function
+    Friend Property SelectedIndexLast As Integer
+
+    Public Function AFTListSelectedNameText() As String
+        Try
+            AFTListSelectedNameText = DirectCast(SelectedItem, AFTListItem).Name.Trim
+
+        Catch ex As Exception
+            AFTListSelectedNameText = ""
+        End Try
+
+    End Function
+    Public Function AFTListSelectedValue() As Integer
+
+        Try
+            AFTListSelectedValue = DirectCast(SelectedItem, AFTListItem).Value
+
+        Catch ex As Exception
+            AFTListSelectedValue = 0
+        End Try
+
+    End Function
+    ''' <summary>
+    ''' The indexes are copied out first because removing items changes SelectedIndices.
+    ''' </summary>
+    Friend Sub AFTDeleteSelectedItems()
+        'remove the selected items from the datasource ***
+
+        If SelectedIndices.Count > 0 Then
+            Dim mArray(SelectedIndices.Count - 1) As Integer
+
+            SelectedIndices.CopyTo(mArray, 0)
+            ' Removal runs from the highest index down, so earlier removals never shift the
+            ' positions still to come. With 1 and 4 selected, 4 goes first; removing 1 first
+            ' would move the old 4 to 3.
+            For i = mArray.Length - 1 To 0 Step -1
+                ' Items can be changed directly only while unbound. While bound, the entries
+                ' are removed from the list behind it instead.
+                If DataSource Is Nothing Then
+                    Items.RemoveAt(mArray(i))
+                Else
+                    mAFTList.RemoveAt(mArray(i))
+                End If
+            Next
+
+            ' This runs after both branches, so afterwards the control always shows mAFTList.
+            BindEnd()
+
+        End If
+
+    End Sub
+
+    ''' <summary>
+    ''' Same order rule as AFTDeleteSelectedItems, applied to the checked entries. Removal goes
+    ''' from the highest index down so the remaining indexes stay valid.
+    ''' </summary>
+    Friend Sub AFTDeleteCheckedItems()
+
+        'remove the selected items from the datasource ***
+
+        If CheckedIndices.Count > 0 Then
+            Dim mArray(CheckedIndices.Count - 1) As Integer
+
+            CheckedIndices.CopyTo(mArray, 0)
+            For i = mArray.Length - 1 To 0 Step -1
+                If DataSource Is Nothing Then
+                    Items.RemoveAt(mArray(i))
+                Else
+                    mAFTList.RemoveAt(mArray(i))
+                End If
+
+            Next
+
+            BindEnd()
+
+        End If
+    End Sub
+
+
+End Class

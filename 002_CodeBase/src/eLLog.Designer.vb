@@ -1,0 +1,84 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class eLLog
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(eLLog))
+        Me.txtData = New System.Windows.Forms.TextBox()
+        Me.button1 = New System.Windows.Forms.Button()
+        Me.Button2 = New System.Windows.Forms.Button()
+        Me.SuspendLayout()
+        '
+        'txtData
+        '
+        Me.txtData.BackColor = System.Drawing.Color.White
+        Me.txtData.Dock = System.Windows.Forms.DockStyle.Top
+        Me.txtData.Location = New System.Drawing.Point(10, 10)
+        Me.txtData.Multiline = True
+        Me.txtData.Name = "txtData"
+        Me.txtData.ReadOnly = True
+        Me.txtData.ScrollBars = System.Windows.Forms.ScrollBars.Vertical
+        Me.txtData.Size = New System.Drawing.Size(484, 193)
+        Me.txtData.TabIndex = 4
+        Me.txtData.WordWrap = False
+        '
+        'button1
+        '
+        Me.button1.Location = New System.Drawing.Point(124, 215)
+        Me.button1.Name = "button1"
+        Me.button1.Size = New System.Drawing.Size(122, 23)
+        Me.button1.TabIndex = 3
+        Me.button1.Text = "Close"
+        Me.button1.UseVisualStyleBackColor = True
+        '
+        'Button2
+        '
+        Me.Button2.Location = New System.Drawing.Point(252, 215)
+        Me.Button2.Name = "Button2"
+        Me.Button2.Size = New System.Drawing.Size(122, 23)
+        Me.Button2.TabIndex = 5
+        Me.Button2.Text = "Copy to Clipboard"
+        Me.Button2.UseVisualStyleBackColor = True
+        '
+        'eLLog
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(504, 251)
+        Me.ControlBox = False
+        Me.Controls.Add(Me.Button2)
+        Me.Controls.Add(Me.txtData)
+        Me.Controls.Add(Me.button1)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
+        Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
+        Me.Name = "eLLog"
+        Me.Padding = New System.Windows.Forms.Padding(10)
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.Text = "Log Messages"
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+    Private WithEvents txtData As System.Windows.Forms.TextBox
+    Private WithEvents button1 As System.Windows.Forms.Button
+    Private WithEvents Button2 As System.Windows.Forms.Button
+End Class
