@@ -14,8 +14,6 @@ Partial Class eLManager
     Private WithEvents lblProxyPortR As System.Windows.Forms.Label
     Private WithEvents lblProxyIPR As System.Windows.Forms.Label
 
-    Friend Property FormUsage As FormUsageEnum
-
     Private Sub elManager_FormClosing(ByVal sender As System.Object, _
                                     ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' ActionStart runs before the Try. The early Return still passes through Finally, so
@@ -28,13 +26,13 @@ Partial Class eLManager
 
             'Indicate that the m_ralvevex is ending
             ApplicationSendInfo()
-            RalvevexError = oRalvevex.ApplicationEndNSL()
+            ShaferError = oShafer.ApplicationEndNSL()
             ' An error of -1079 is treated like success and shows no message.
-            If RalvevexError <> 0 And RalvevexError <> -1079 Then
-                Dim err As Ralvevex.ErrorCodes
-                err = RalvevexError
+            If ShaferError <> 0 And ShaferError <> -1079 Then
+                Dim err As Shafer.ErrorCodes
+                err = ShaferError
                 Dim s As String = ""
-                Ralvevex.GetErrorMessage(err, s)
+                Shafer.GetErrorMessage(err, s)
                 ' Replace is case-sensitive, so only the lowercase "ralvevex" is reworded.
                 s = s.Replace("ralvevex", "eLicense")
                 MsgBoxOK(s, MsgBoxStyle.Critical)
@@ -356,18 +354,18 @@ Partial Class eLManager
             End If
 
             ' The internet connection is tested before the return is attempted.
-            RalvevexError = oRalvevex.NSLTestInternetConnection
-            If RalvevexError <> 0 Then
+            ShaferError = oShafer.NSLTestInternetConnection
+            If ShaferError <> 0 Then
                 msg = "No internet connection available"
                 MsgBoxOK(msg, MsgBoxStyle.Critical)
                 Exit Sub
             End If
 
-            RalvevexError = oRalvevex.ReturnLicense(elLicenseCode)
-            If RalvevexError <> 0 And RalvevexError <> -1079 Then
-                Dim err As Ralvevex.ErrorCodes
-                err = RalvevexError
-                Ralvevex.GetErrorMessage(err, msg)
+            ShaferError = oShafer.ReturnLicense(elLicenseCode)
+            If ShaferError <> 0 And ShaferError <> -1079 Then
+                Dim err As Shafer.ErrorCodes
+                err = ShaferError
+                Shafer.GetErrorMessage(err, msg)
                 MsgBoxOK(msg, MsgBoxStyle.Critical)
             End If
 
@@ -394,26 +392,26 @@ Partial Class eLManager
         Dim licenseStatus As Integer = 0
         ' Both an empty and a Nothing regdata value call GetLicense with Nothing.
         If Not String.IsNullOrEmpty(regdata) Then
-            RalvevexError = oRalvevex.GetLicense(code, regdata)
+            ShaferError = oShafer.GetLicense(code, regdata)
         Else
-            RalvevexError = oRalvevex.GetLicense(code, Nothing)
+            ShaferError = oShafer.GetLicense(code, Nothing)
         End If
 
-        If RalvevexError <> 0 Then
-            Dim err As Ralvevex.ErrorCodes
-            err = RalvevexError
+        If ShaferError <> 0 Then
+            Dim err As Shafer.ErrorCodes
+            err = ShaferError
             Dim msg As String = ""
-            Ralvevex.GetErrorMessage(err, msg)
+            Shafer.GetErrorMessage(err, msg)
             MsgBoxOK(msg, MsgBoxStyle.Critical)
             Return False
         End If
 
-        RalvevexError = oRalvevex.GetLicenseStatus(licenseStatus)
-        If RalvevexError <> 0 Then
-            Dim err As Ralvevex.ErrorCodes
-            err = RalvevexError
+        ShaferError = oShafer.GetLicenseStatus(licenseStatus)
+        If ShaferError <> 0 Then
+            Dim err As Shafer.ErrorCodes
+            err = ShaferError
             Dim msg As String = ""
-            Ralvevex.GetErrorMessage(err, msg)
+            Shafer.GetErrorMessage(err, msg)
             MsgBoxOK(msg, MsgBoxStyle.Critical)
             Return False
         End If
@@ -421,8 +419,8 @@ Partial Class eLManager
         ' A negative status is a failure and shows its enum text. Zero or above counts as
         ' activated.
         If licenseStatus < 0 Then
-            Dim result As Ralvevex.LicenseStatus = licenseStatus
-            MsgBoxOK(Ralvevex.ToStringEnums(result), MsgBoxStyle.Critical)
+            Dim result As Shafer.LicenseStatus = licenseStatus
+            MsgBoxOK(Shafer.ToStringEnums(result), MsgBoxStyle.Critical)
             Return False
         Else
             Return True
@@ -493,12 +491,12 @@ Partial Class eLManager
         Try
             Dim cert As String = ""
             Dim licenseCode As String = txtLicenseCode.Text
-            Dim testshafer As Integer = oRalvevex.GetActivationCert(licenseCode, cert, elRegistraionString)
+            Dim testshafer As Integer = oShafer.GetActivationCert(licenseCode, cert, elRegistraionString)
 
             If testshafer <> 0 Then
-                Dim err As Ralvevex.ErrorCodes = testshafer
+                Dim err As Shafer.ErrorCodes = testshafer
                 Dim s As String = ""
-                Ralvevex.GetErrorMessage(err, s)
+                Shafer.GetErrorMessage(err, s)
                 MsgBoxOK(s, MsgBoxStyle.Critical)
                 Exit Sub
             End If
@@ -514,29 +512,29 @@ Partial Class eLManager
     Private Sub cmdImportCert_Click(ByVal sender As System.Object, _
                                             ByVal e As System.EventArgs) Handles btnImportCert.Click
         Try
-            RalvevexError = oRalvevex.ImportActivationCert(txtLicenseCode.Text, txtCert.Text)
+            ShaferError = oShafer.ImportActivationCert(txtLicenseCode.Text, txtCert.Text)
             ' An import error is shown, but the status check and refresh still run.
-            If RalvevexError <> 0 Then
-                Dim err As Ralvevex.ErrorCodes = RalvevexError
+            If ShaferError <> 0 Then
+                Dim err As Shafer.ErrorCodes = ShaferError
                 Dim s As String = ""
-                Ralvevex.GetErrorMessage(err, s)
+                Shafer.GetErrorMessage(err, s)
                 MsgBoxOK(s, MsgBoxStyle.Critical)
             End If
 
             Dim licenseStatus As Integer = 0
-            RalvevexError = oRalvevex.GetLicenseStatus(licenseStatus)
+            ShaferError = oShafer.GetLicenseStatus(licenseStatus)
             ' -1094 is not reported as an error here.
-            If RalvevexError <> 0 And RalvevexError <> -1094 Then
-                Dim err As Ralvevex.ErrorCodes = RalvevexError
+            If ShaferError <> 0 And ShaferError <> -1094 Then
+                Dim err As Shafer.ErrorCodes = ShaferError
                 Dim s As String = ""
-                Ralvevex.GetErrorMessage(err, s)
+                Shafer.GetErrorMessage(err, s)
                 MsgBoxOK(s, MsgBoxStyle.Critical)
             End If
 
             If licenseStatus = -2 Then
-                Dim err As Ralvevex.ErrorCodes = RalvevexError
+                Dim err As Shafer.ErrorCodes = ShaferError
                 Dim s As String = ""
-                Ralvevex.GetErrorMessage(err, s)
+                Shafer.GetErrorMessage(err, s)
                 MsgBoxOK(s, MsgBoxStyle.Critical)
             End If
 

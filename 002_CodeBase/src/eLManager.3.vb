@@ -5,8 +5,6 @@ Imports System.IO
 Partial Friend Class eLManager
     Inherits System.Windows.Forms.Form
 
-    Friend Property FormUsage As eLManager.FormUsageEnum
-
     Private Sub cmdDeactivateCert_Click(sender As Object, e As EventArgs) Handles btnDeactivateCert.Click
         Dim DeactivationCert As String = ""
         Try
@@ -81,7 +79,7 @@ Partial Friend Class eLManager
         elGetVersions()
 
         ShowStatus("Loading RENVEVIA Features...")
-        ShowStatus("RENVEVIA Features: " & elMod.GetRENVEVIAFeatures())
+        ShowStatus("RENVEVIA Features: " & elMod.GetAFTFeatures())
         ShowStatus("Virtual Machine: " & elVirtualString)
         ShowStatus("Loading App Features...")
 
