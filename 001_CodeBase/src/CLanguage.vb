@@ -292,7 +292,7 @@ Friend Class CLanguage 'holds language data - is created as a global class
             Response = "The following error occurred reading the file '" & FileName & "'" & vbNewLine
             Response = Response & ErrLocation & vbNewLine
             Response = Response & "English will be used."
-            MsgBox(Response, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+            MsgBox(Response, MsgBoxStyle.Exclamation, AFTAppName)
             ' Falling back to English here, together with the ErrLocation still set, makes
             ' SetLanguageStrings exit without reading.
             mvarOutputLanguage = 0
@@ -343,7 +343,7 @@ Friend Class CLanguage 'holds language data - is created as a global class
         DataLine = "The following error occurred reading the file '" & FileName & "'" & vbNewLine
         DataLine = DataLine & ErrString & vbNewLine
         DataLine = DataLine & "English will be used."
-        MsgBox(DataLine, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+        MsgBox(DataLine, MsgBoxStyle.Exclamation, AFTAppName)
 
     End Sub
 
@@ -1022,7 +1022,7 @@ Friend Class CLanguage 'holds language data - is created as a global class
             DataLine = "The following error occurred reading the file '" & FileName & "'" & vbNewLine
             DataLine = DataLine & ErrString & vbNewLine
             DataLine = DataLine & "English will be used."
-            MsgBox(DataLine, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+            MsgBox(DataLine, MsgBoxStyle.Exclamation, AFTAppName)
 
             'delete everything and set back into English
             mvarOutputLanguage = 0

@@ -977,7 +977,7 @@ GetKeyError: 'error
 
         Dim RunTime As Single
 
-        RunTime = Timer - StartTime
+        RunTime = Microsoft.VisualBasic.Timer - StartTime
         ' Timer counts seconds since midnight, so a negative difference means midnight has passed
         ' and a day is added back. A run longer than a day cannot be told apart from a shorter
         ' one.
@@ -995,8 +995,8 @@ GetKeyError: 'error
 
         Dim StoppingTime As Single
 
-        StoppingTime = Timer
-        While Timer - StoppingTime <= DelayTime
+        StoppingTime = Microsoft.VisualBasic.Timer
+        While Microsoft.VisualBasic.Timer - StoppingTime <= DelayTime
             ' DoEvents keeps the window responsive but lets other event handlers run during the
             ' wait, including ones that call back into this code.
             Application.DoEvents()
@@ -1407,7 +1407,7 @@ ExitFunction:
         ' Indexing is 1-based: for size 5 the pairs (1,5) and (2,4) are swapped and element 3
         ' stays. Sizes 0 and 1 change nothing.
         For i = 1 To (ArraySize \ 2)
-            SwapIntegers(Array1(i), Array1(ArraySize - i + 1))
+            Swap(Array1(i), Array1(ArraySize - i + 1))
         Next i
     End Sub
     Public Sub CopyArraySingle_DEAD(ByRef SourceArray() As Single, ByRef TargetArray() As Single, ByRef Size1 As Object, Optional ByRef Size2 As Object = 0, Optional ByRef Size3 As Object = 0)

@@ -466,4 +466,138 @@ Partial Module COMPDATA
 
 	End Sub
 
+    Friend Function ChangeObjectParams(ByRef ObjType As objtypesEnum, _
+            ByRef ObjID As Integer, _
+            ByRef PrameterID As ChangeParamsEnum, _
+            ByRef ChangeCode As ChangeCodeEnum, _
+            ByRef NewSingleParam As Single, _
+            ByRef NewIntParam As Integer, _
+            ByRef NewStringParam As String) As ChangeObjErrorEnum
+        ' In EXE mode runtime errors are skipped, so an error thrown inside a change call can
+        ' leave ErrFlag as chngerrNone.
+        If EXE_Mode Then On Error Resume Next
+        Dim ObjIndex As Integer 'index to object
+        Dim Retval As Integer 'redundant test results
+        Dim ErrFlag As ChangeObjErrorEnum 'change code error flag
+        'init
+        ErrFlag = ChangeObjErrorEnum.chngerrNone
+        'try to change object and params
+        Select Case ObjType
+            Case objtypesEnum.objtypeJct
+                ObjIndex = JctIndexFromTag(ObjID)
+                ' A tag lookup result of 0 means no junction has that ID.
+                If ObjIndex = 0 Then
+                    ErrFlag = ChangeObjErrorEnum.chngerrObjNotFound
+                Else
+                    With JctObj(ObjIndex)
+                        ErrFlag = .ChangeJctParams(PrameterID, ChangeCode, NewSingleParam, NewIntParam, NewStringParam)
+                        ' The definition check runs after the change even when ChangeJctParams
+                        ' reports an error. Pipes use different arguments for the same check.
+                        Retval = .IsJctDefined(False, True)
+                    End With
+                End If
+            Case objtypesEnum.objtypePipe
+                ObjIndex = PipeIndexFromTag(ObjID)
+                If ObjIndex = 0 Then
+                    ErrFlag = ChangeObjErrorEnum.chngerrObjNotFound
+                Else
+                    With PipeObj(ObjIndex)
+                        ErrFlag = .ChangePipeParams(PrameterID, ChangeCode, NewSingleParam, NewIntParam, NewStringParam)
+                        Retval = .IsPipeDefined(False, False)
+                    End With
+                End If
+        End Select 'ObjType
+        'return result
+        ChangeObjectParams = ErrFlag
+    End Function
+
+    '''<summary>Returns string representation of the change code error flag</summary>
+    Private Function GetChangeCodeErrorText(ByRef ErrFlag As ChangeObjErrorEnum) As String
+        If EXE_Mode Then On Error Resume Next
+        Dim RetString As String 'function return
+        Select Case ErrFlag
+            Case ChangeObjErrorEnum.chngerrObjNotFound
+                RetString = "Object not found"
+            Case ChangeObjErrorEnum.chngerrInvalidParamID
+                RetString = "Invalid parameter ID"
+            Case ChangeObjErrorEnum.chngerrParamConflict
+                RetString = "Parameter conflict"
+            Case ChangeObjErrorEnum.chngerrParamValueInvalid
+                RetString = "Invalid parameter value"
+            Case ChangeObjErrorEnum.chngerrChangeTypeInvalid
+                RetString = "Invalid change type"
+            Case ChangeObjErrorEnum.chngerrExcelDataInvalid
+                RetString = "Problem with data formating in Excel"
+            Case ChangeObjErrorEnum.chngerrParamNoUnits
+                RetString = "Parameter is not currently set in the model and/or has no units"
+            Case ChangeObjErrorEnum.chngerrScenarioNotFound
+                RetString = "Scenario not found in the model"
+            Case ChangeObjErrorEnum.chngerrScenarioNotUnique
+                RetString = "Scenario name is not unique in the model (use full scenario path name)"
+            Case Else
+                ' Unknown flags are shown by number, so codes without text are still reported.
+                RetString = "Other error #" & CommonStrings.ToSTR(ErrFlag)
+        End Select
+        'return result
+        GetChangeCodeErrorText = RetString
+    End Function
+
+    '''<summary>
+    '''Returns string representation of the change code specified in the
+    '''input argument.
+    '''</summary>
+    '''<param name="ChangeCode">ChangeCodeEnum to consider</param>
+    '''<param name="ChangeValue">Value to modify change</param>
+    '''<returns>String representation of ChangeCode</returns>
+    Public Function GetChangeCodeText(ByRef ChangeCode As ChangeCodeEnum, _
+        Optional ByRef ChangeValue As String = "") As String
+        If EXE_Mode Then On Error Resume Next
+        Dim RetString As String 'function return
+        'assign change string
+        Select Case ChangeCode
+            Case ChangeCodeEnum.chngSetEqualTo, ChangeCodeEnum.chngSetIntegerTo
+                RetString = "set equal to"
+                If ChangeValue <> "" Then
+                    RetString = RetString & " " & ChangeValue
+                End If
+            ' For example, chngAddValue with "5" gives "added 5 to original value", and with "" it
+            ' gives "added to original value".
+            Case ChangeCodeEnum.chngAddValue, ChangeCodeEnum.chngAddIntegerValue
+                RetString = "added"
+                If ChangeValue <> "" Then
+                    RetString = RetString & " " & ChangeValue
+                End If
+                RetString = RetString & " to original value"
+            Case ChangeCodeEnum.chngAddValuePct
+                RetString = "changed by"
+                If ChangeValue <> "" Then
+                    RetString = RetString & " " & ChangeValue
+                End If
+                RetString = RetString & " percent"
+            Case ChangeCodeEnum.chngSetStringTo
+                RetString = "set equal to"
+                If ChangeValue <> "" Then
+                    ' String values are wrapped in single quotes. Numeric values are not.
+                    RetString = RetString & " " & "'" & ChangeValue & "'"
+                End If
+            Case ChangeCodeEnum.chngAddString
+                RetString = "added"
+                If ChangeValue <> "" Then
+                    RetString = RetString & " " & "'" & ChangeValue & "'"
+                End If
+            Case ChangeCodeEnum.chngDeleteString
+                RetString = "deleted"
+                If ChangeValue <> "" Then
+                    RetString = RetString & " " & "'" & ChangeValue & "'"
+                End If
+        End Select
+        'return result
+        GetChangeCodeText = RetString
+    End Function
+
+    ' Text shown in cell (Row, Col) of Sheet.
+    Friend Function GetCellTextFromWorksheet(ByVal Sheet As Microsoft.Office.Interop.Excel.Worksheet, ByVal Row As Integer, ByVal Col As Integer) As String
+        Return CStr(CType(Sheet.Cells(Row, Col), Microsoft.Office.Interop.Excel.Range).Text)
+    End Function
+
 End Module

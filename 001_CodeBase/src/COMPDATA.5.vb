@@ -213,7 +213,7 @@ Partial Module COMPDATA
     ''' Units are tried in this order: the requested units, then preferred unit slot 0, then slot 6.
     ''' Nothing is tried after slot 6.
     ''' </summary>
-    Public Sub SetListIndexToUnits(ByRef ListBox As RENVEVIAComboBox, ByRef InputUnits As String)
+    Public Sub SetListIndexToUnits(ByRef ListBox As AFTComboBox, ByRef InputUnits As String)
         Dim Unit_found As Boolean
         Unit_found = Change_ComboBox_ListIndex(ListBox, InputUnits, False, False, False)
         If Unit_found = True Then Exit Sub
@@ -282,7 +282,7 @@ Partial Module COMPDATA
         ' removed junction.
         If RemoveGoJunction = True Then
             Dim MyEnum As Northwoods.Go.GoNodeLinkEnumerator
-            Dim MyLink As RENVEVIADiagramPipe
+            Dim MyLink As AFTDiagramPipe
             ' Any failure while tearing down the diagram is swallowed here, so the data arrays
             ' below are still compacted.
             Try
@@ -320,7 +320,7 @@ Partial Module COMPDATA
         If JctIndex > 0 Then
             Endly = NumberOfComponentTypes(JctTypeIndex)
             Select Case JctTypeIndex
-                Case JunctionEnum.jAreaChange
+                Case JunctionTypeEnum.AREA_CHANGE
                     ' Each per-type array is also kept packed by swap-with-last, and the moved
                     ' element's JctTypeIndex is rewritten to match its new slot. For example, with
                     ' 3 tanks and tank 1 deleted, tank 3 moves to slot 1 and the array is resized
@@ -339,7 +339,7 @@ Partial Module COMPDATA
                     Else
                         JctAreaChange = Nothing
                     End If
-                Case JunctionEnum.jBranch
+                Case JunctionTypeEnum.BRANCH
                     If i < Endly Then
                         JctBranch(i) = JctBranch(Endly)
                         'UPGRADE_WARNING: Couldn't resolve default property of object JctBranch().
@@ -353,7 +353,7 @@ Partial Module COMPDATA
                         JctBranch = Nothing
                     End If
                     
-                Case JunctionEnum.jCheckValve
+                Case JunctionTypeEnum.CHECK_VALVE
                     If i < Endly Then
                         JctCheckValve(i) = JctCheckValve(Endly)
                         'UPGRADE_WARNING: Couldn't resolve default property of object JctCheckValve().
@@ -366,7 +366,7 @@ Partial Module COMPDATA
                     Else
                         JctCheckValve = Nothing
                     End If
-                Case JunctionEnum.jControlValve
+                Case JunctionTypeEnum.CONTROL_VALVE
                     If i < Endly Then
                         JctControlValve(i) = JctControlValve(Endly)
                         'UPGRADE_WARNING: Couldn't resolve default property of object JctControlValve().
@@ -380,7 +380,7 @@ Partial Module COMPDATA
                         JctControlValve = Nothing
                     End If
                     
-                Case JunctionEnum.jDeadEnd
+                Case JunctionTypeEnum.DEAD_END
                     If i < Endly Then
                         JctDeadEnd(i) = JctDeadEnd(Endly)
                         'UPGRADE_WARNING: Couldn't resolve default property of object JctDeadEnd().
@@ -393,7 +393,7 @@ Partial Module COMPDATA
                     Else
                         JctDeadEnd = Nothing
                     End If
-                Case JunctionEnum.jElbow
+                Case JunctionTypeEnum.ELBOW
                     
                     If i < Endly Then
                         JctElbow(i) = JctElbow(Endly)
@@ -408,7 +408,7 @@ Partial Module COMPDATA
                         JctElbow = Nothing
                     End If
                     
-                Case JunctionEnum.jFlowKnown
+                Case JunctionTypeEnum.FLOW_KNOWN
                     If i < Endly Then
                         JctFlowKnown(i) = JctFlowKnown(Endly)
                         'UPGRADE_WARNING: Couldn't resolve default property of object JctFlowKnown().
@@ -421,7 +421,7 @@ Partial Module COMPDATA
                     Else
                         JctFlowKnown = Nothing
                     End If
-                Case JunctionEnum.jGenericComponent
+                Case JunctionTypeEnum.GENCOMP
                     If i < Endly Then
                         JctGenComp(i) = JctGenComp(Endly)
                         'UPGRADE_WARNING: Couldn't resolve default property of object JctGenComp().
@@ -434,7 +434,7 @@ Partial Module COMPDATA
                     Else
                         JctGenComp = Nothing
                     End If
-                Case JunctionEnum.jHeatExchanger
+                Case JunctionTypeEnum.HEAT_EXCH
                     If i < Endly Then
                         JctHeatExch(i) = JctHeatExch(Endly)
                         'UPGRADE_WARNING: Couldn't resolve default property of object JctHeatExch().
@@ -447,7 +447,7 @@ Partial Module COMPDATA
                     Else
                         JctHeatExch = Nothing
                     End If
-                Case JunctionEnum.jOrifice
+                Case JunctionTypeEnum.ORIFICE
                     If i < Endly Then
                         JctOrifice(i) = JctOrifice(Endly)
                         'UPGRADE_WARNING: Couldn't resolve default property of object JctOrifice().
@@ -461,7 +461,7 @@ Partial Module COMPDATA
                         JctOrifice = Nothing
                     End If
                     
-                Case JunctionEnum.jPressureKnown
+                Case JunctionTypeEnum.PRESSURE_KNOWN
                     If i < Endly Then
                         JctPressureKnown(i) = JctPressureKnown(Endly)
                         'UPGRADE_WARNING: Couldn't resolve default property of object JctPressureKnown().
@@ -474,7 +474,7 @@ Partial Module COMPDATA
                     Else
                         JctPressureKnown = Nothing
                     End If
-                Case JunctionEnum.jPump
+                Case JunctionTypeEnum.PUMP
                     ' Pump configurations are cleared before the slot is overwritten or dropped,
                     ' while JctPump(i) still refers to the pump being deleted.
                     JctPump(i).JPump.ClearConfigs()
@@ -490,7 +490,7 @@ Partial Module COMPDATA
                     Else
                         JctPump = Nothing
                     End If
-                Case JunctionEnum.jReliefValve
+                Case JunctionTypeEnum.RELIEF_VALVE
                     If i < Endly Then
                         JctReliefValve(i) = JctReliefValve(Endly)
                         'UPGRADE_WARNING: Couldn't resolve default property of object JctReliefValve().
@@ -503,7 +503,7 @@ Partial Module COMPDATA
                     Else
                         JctReliefValve = Nothing
                     End If
-                Case JunctionEnum.jTank
+                Case JunctionTypeEnum.TANK
                     If i < Endly Then
                         JctTank(i) = JctTank(Endly)
                         'UPGRADE_WARNING: Couldn't resolve default property of object JctTank().
@@ -516,7 +516,7 @@ Partial Module COMPDATA
                     Else
                         JctTank = Nothing
                     End If
-                Case JunctionEnum.jScreen
+                Case JunctionTypeEnum.SCREEN_LOSS
                     If i < Endly Then
                         JctScreen(i) = JctScreen(Endly)
                         'UPGRADE_WARNING: Couldn't resolve default property of object JctScreen().
@@ -530,7 +530,7 @@ Partial Module COMPDATA
                         JctScreen = Nothing
                     End If
                     
-                Case JunctionEnum.jSpray
+                Case JunctionTypeEnum.SPRAY
                     If i < Endly Then
                         JctSpray(i) = JctSpray(Endly)
                         'UPGRADE_WARNING: Couldn't resolve default property of object JctSpray().
@@ -544,7 +544,7 @@ Partial Module COMPDATA
                         JctSpray = Nothing
                     End If
                     
-                Case JunctionEnum.jTeeWye
+                Case JunctionTypeEnum.TEE_AND_WYE
                     If i < Endly Then
                         JctTeeWye(i) = JctTeeWye(Endly)
                         'UPGRADE_WARNING: Couldn't resolve default property of object JctTeeWye().
@@ -558,7 +558,7 @@ Partial Module COMPDATA
                         JctTeeWye = Nothing
                     End If
                     
-                Case JunctionEnum.jThreeWayValve
+                Case JunctionTypeEnum.THREE_WAY_VALVE
                     If i < Endly Then
                         JctThreeWayValve(i) = JctThreeWayValve(Endly)
                         'UPGRADE_WARNING: Couldn't resolve default property of object JctThreeWayValve().
@@ -571,7 +571,7 @@ Partial Module COMPDATA
                     Else
                         JctThreeWayValve = Nothing
                     End If
-                Case JunctionEnum.jValve
+                Case JunctionTypeEnum.VALVE
                     If i < Endly Then
                         JctValve(i) = JctValve(Endly)
                         'UPGRADE_WARNING: Couldn't resolve default property of object JctValve().
@@ -585,7 +585,7 @@ Partial Module COMPDATA
                         JctValve = Nothing
                     End If
                     
-                Case JunctionEnum.jVenturi
+                Case JunctionTypeEnum.VENTURI
                     If i < Endly Then
                         JctVenturi(i) = JctVenturi(Endly)
                         'UPGRADE_WARNING: Couldn't resolve default property of object JctVenturi().

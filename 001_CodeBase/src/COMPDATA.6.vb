@@ -39,62 +39,62 @@ NextDimIndex:
             TempNumber = NumberOfComponentTypes(TempJunctionType)
             Select Case TempJunctionType
 
-                Case Is = AreaChange
+                Case Is = JunctionTypeEnum.AREA_CHANGE
                     For TempDimIndex = TempNumber To 1 Step -1
                         JctAreaChange(TempDimIndex) = Nothing
                     Next TempDimIndex
                     JctAreaChange = Nothing
-                Case Is = Branch
+                Case Is = JunctionTypeEnum.BRANCH
                     For TempDimIndex = TempNumber To 1 Step -1
                         JctBranch(TempDimIndex) = Nothing
                     Next TempDimIndex
                     JctBranch = Nothing
-                Case Is = CheckValve
+                Case Is = JunctionTypeEnum.CHECK_VALVE
                     For TempDimIndex = TempNumber To 1 Step -1
                         JctCheckValve(TempDimIndex) = Nothing
                     Next TempDimIndex
                     JctCheckValve = Nothing
-                Case Is = ControlValve
+                Case Is = JunctionTypeEnum.CONTROL_VALVE
                     For TempDimIndex = TempNumber To 1 Step -1
                         JctControlValve(TempDimIndex) = Nothing
                     Next TempDimIndex
                     JctControlValve = Nothing
-                Case Is = CTE_DEADEND
+                Case Is = JunctionTypeEnum.DEAD_END
                     For TempDimIndex = TempNumber To 1 Step -1
                         JctDeadEnd(TempDimIndex) = Nothing
                     Next TempDimIndex
                     JctDeadEnd = Nothing
-                Case Is = elbow
+                Case Is = JunctionTypeEnum.ELBOW
                     For TempDimIndex = TempNumber To 1 Step -1
                         JctElbow(TempDimIndex) = Nothing
                     Next TempDimIndex
                     JctElbow = Nothing
-                Case Is = FlowKnown
+                Case Is = JunctionTypeEnum.FLOW_KNOWN
                     For TempDimIndex = TempNumber To 1 Step -1
                         JctFlowKnown(TempDimIndex) = Nothing
                     Next TempDimIndex
                     JctFlowKnown = Nothing
-                Case Is = CTE_GENERAL_COMPONENT
+                Case Is = JunctionTypeEnum.GENCOMP
                     For TempDimIndex = TempNumber To 1 Step -1
                         JctGenComp(TempDimIndex) = Nothing
                     Next TempDimIndex
                     JctGenComp = Nothing
-                Case Is = HeatExchanger
+                Case Is = JunctionTypeEnum.HEAT_EXCH
                     For TempDimIndex = TempNumber To 1 Step -1
                         JctHeatExch(TempDimIndex) = Nothing
                     Next TempDimIndex
                     JctHeatExch = Nothing
-                Case Is = orifice
+                Case Is = JunctionTypeEnum.ORIFICE
                     For TempDimIndex = TempNumber To 1 Step -1
                         JctOrifice(TempDimIndex) = Nothing
                     Next TempDimIndex
                     JctOrifice = Nothing
-                Case Is = PressureKnown
+                Case Is = JunctionTypeEnum.PRESSURE_KNOWN
                     For TempDimIndex = TempNumber To 1 Step -1
                         JctPressureKnown(TempDimIndex) = Nothing
                     Next TempDimIndex
                     JctPressureKnown = Nothing
-                Case Is = CTE_PUMP
+                Case Is = JunctionTypeEnum.PUMP
                     For TempDimIndex = TempNumber To 1 Step -1
                         ' Pump configurations are cleared before the pump reference is
                         ' released.
@@ -102,42 +102,42 @@ NextDimIndex:
                         JctPump(TempDimIndex) = Nothing
                     Next TempDimIndex
                     JctPump = Nothing
-                Case Is = CTE_RELIEF_VALVE
+                Case Is = JunctionTypeEnum.RELIEF_VALVE
                     For TempDimIndex = TempNumber To 1 Step -1
                         JctReliefValve(TempDimIndex) = Nothing
                     Next TempDimIndex
                     JctReliefValve = Nothing
-                Case Is = strainer
+                Case Is = JunctionTypeEnum.SCREEN_LOSS
                     For TempDimIndex = TempNumber To 1 Step -1
                         JctScreen(TempDimIndex) = Nothing
                     Next TempDimIndex
                     JctScreen = Nothing
-                Case Is = CTE_SPRAYNOZZLE
+                Case Is = JunctionTypeEnum.SPRAY
                     For TempDimIndex = TempNumber To 1 Step -1
                         JctSpray(TempDimIndex) = Nothing
                     Next TempDimIndex
                     JctSpray = Nothing
-                Case Is = Tank
+                Case Is = JunctionTypeEnum.TANK
                     For TempDimIndex = TempNumber To 1 Step -1
                         JctTank(TempDimIndex) = Nothing
                     Next TempDimIndex
                     JctTank = Nothing
-                Case Is = teeWye
+                Case Is = JunctionTypeEnum.TEE_AND_WYE
                     For TempDimIndex = TempNumber To 1 Step -1
                         JctTeeWye(TempDimIndex) = Nothing
                     Next TempDimIndex
                     JctTeeWye = Nothing
-                Case Is = CTE_3WAY_VALVE
+                Case Is = JunctionTypeEnum.THREE_WAY_VALVE
                     For TempDimIndex = TempNumber To 1 Step -1
                         JctThreeWayValve(TempDimIndex) = Nothing
                     Next TempDimIndex
                     JctThreeWayValve = Nothing
-                Case Is = VALVE
+                Case Is = JunctionTypeEnum.VALVE
                     For TempDimIndex = TempNumber To 1 Step -1
                         JctValve(TempDimIndex) = Nothing
                     Next TempDimIndex
                     JctValve = Nothing
-                Case Is = Venturi
+                Case Is = JunctionTypeEnum.VENTURI
                     For TempDimIndex = TempNumber To 1 Step -1
                         JctVenturi(TempDimIndex) = Nothing
                     Next TempDimIndex
@@ -158,6 +158,12 @@ NextDimIndex:
         MaxJctIndex = 0
 
     End Sub
+
+    ' OverwriteOption values of CheckRawData and SetRawData.
+    Public Const cancel_overwrite As Integer = -1
+    Public Const create_new As Integer = 1
+    Public Const overwriteModeAllowed As Integer = 2
+    Public Const overwriteModeCurrent As Integer = 3
 
     ''' <summary>
     ''' Stores TempRawDataObj's data either as a fresh data set or over the set at TempObjIndex,
@@ -450,7 +456,7 @@ Err_Renamed:
                 If ChangeType = RawDataChange.oldtype Then JctObj(JctNum).RawDataFileName = "None"
             End If
 
-            If JctObj(JctNum).JctType = CTE_PUMP Then
+            If JctObj(JctNum).JctType = JunctionTypeEnum.PUMP Then
 
                 With JctObj(JctNum).JPump
 
@@ -469,7 +475,7 @@ Err_Renamed:
                 End With
             End If
 
-            If JctObj(JctNum).JctType = HeatExchanger Then
+            If JctObj(JctNum).JctType = JunctionTypeEnum.HEAT_EXCH Then
 
                 With JctObj(JctNum)
                     ' Unlike the two cases above, the heat-rate name is passed without a
@@ -576,7 +582,7 @@ Err_Renamed:
         For JctIndex = 1 To MaxJctIndex
             Select Case JctObj(JctIndex).JctType
 
-                Case valve
+                Case JunctionTypeEnum.VALVE
                     ' Valves using equivalent-length losses go back to user entry with
                     ' LossValueUser -1, then IsJctDefined rechecks the junction.
                     If JctObj(JctIndex).JValve.ValveSource = valveSourceEnum.valveSourceEquivLength Then
@@ -587,7 +593,7 @@ Err_Renamed:
                         End With
                     End If
 
-                Case elbow
+                Case JunctionTypeEnum.ELBOW
                     ' Elbows of the equivalent-length type are reset the same way, with
                     ' ElbowType set to 3.
                     If JctObj(JctIndex).JElbow.ElbowType = ElbowTypeEnum.DarbyEquivLength Then
@@ -627,7 +633,7 @@ Err_Renamed:
         For JctIndex = 1 To MaxJctIndex
             Select Case JctObj(JctIndex).JctType
 
-                Case valve
+                Case JunctionTypeEnum.VALVE
                     If JctObj(JctIndex).JValve.ValveSource = valveSourceEnum.valveSourceDarby3K Then
                         With JctObj(JctIndex)
                             .JValve.ValveSource = valveSourceEnum.valveSourceUser
@@ -636,7 +642,7 @@ Err_Renamed:
                         End With
                     End If
 
-                Case elbow
+                Case JunctionTypeEnum.ELBOW
                     ' Darby 3K elbows get the same reset as in
                     ' Clear_EquivLength_From_Scenario, but IsJctDefined is called with its
                     ' arguments the other way round.
@@ -688,8 +694,8 @@ Err_Renamed:
         For JctIndex = 1 To MaxJctIndex
             Select Case JctObj(JctIndex).JctType
 
-                Case valve
-                Case elbow
+                Case JunctionTypeEnum.VALVE
+                Case JunctionTypeEnum.ELBOW
             End Select
         Next JctIndex
 

@@ -11,6 +11,53 @@ Partial Module COMPDATA
 	''' reference types inside this value type, so CopyMeFrom is the way to get an independent copy.
 	''' </summary>
 	Structure OutputStyle
+		' Number of parameters a table offers: the top index of its parameter array, as sized by
+		' SetUpOutputParamObjects.
+		ReadOnly Property NumPipeParams() As Integer
+			Get
+				Return UBound(PipeOutputParams)
+			End Get
+		End Property
+		ReadOnly Property NumJctParams() As Integer
+			Get
+				Return UBound(JctOutputParams)
+			End Get
+		End Property
+		ReadOnly Property NumPumpSumParams() As Integer
+			Get
+				Return UBound(PumpSumOutputParams)
+			End Get
+		End Property
+		ReadOnly Property NumValveSumParams() As Integer
+			Get
+				Return UBound(ValveSumOutputParams)
+			End Get
+		End Property
+		ReadOnly Property NumHexSumParams() As Integer
+			Get
+				Return UBound(HexSumOutputParams)
+			End Get
+		End Property
+		ReadOnly Property NumTankSumParams() As Integer
+			Get
+				Return UBound(TankSumOutputParams)
+			End Get
+		End Property
+		ReadOnly Property NumPipeOptParams() As Integer
+			Get
+				Return UBound(PipeOptOutputParams)
+			End Get
+		End Property
+		ReadOnly Property NumPipeHTParams() As Integer
+			Get
+				Return UBound(PipeHTOutputParams)
+			End Get
+		End Property
+		ReadOnly Property NumSlurryParams() As Integer
+			Get
+				Return UBound(SlurryOutputParams)
+			End Get
+		End Property
 		Dim NumPipeParamsUsed As Integer
 		Dim DisplayOrderPipe() As OutputDisplayStruct  'stores data directly from spec'd from user, not going to hold void param in array
 		Dim NumJctParamsUsed As Integer

@@ -645,6 +645,8 @@ Partial Module COMPDATA
         chngerrChangeTypeInvalid = 5
         chngerrExcelDataInvalid = 6
         chngerrParamNoUnits = 7
+        chngerrScenarioNotFound = 9
+        chngerrScenarioNotUnique = 10
     End Enum
 
     Structure OutputDisplayStruct
@@ -695,6 +697,8 @@ Partial Module COMPDATA
         Dim ShowJctRawData As Integer
         Dim ShowDesignAlerts As Integer
         Dim ShowForceSets As Integer
+        Dim IncludeBillOfMaterials As Integer
+        Dim ShowJctConnectors As Boolean
     End Structure
 
 End Module

@@ -232,228 +232,228 @@ Partial Module COMPDATA
 
         For i = 1 To 29
             ' Icon 1 is the default for any type the Select below does not override.
-            ToolboxData(i).RENVEVIADefaultIcon = 1
+            ToolboxData(i).AFTDefaultIcon = 1
             Select Case i
-                Case JunctionTypeEnum.AREACHANGE
-                    ToolboxData(i).RENVEVIAPosition = 5
-                    ToolboxData(i).RENVEVIADefaultIcon = 3
+                Case JunctionTypeEnum.AREA_CHANGE
+                    ToolboxData(i).AFTPosition = 5
+                    ToolboxData(i).AFTDefaultIcon = 3
                     If Not localColor.IsEmpty Then
-                        ToolboxData(i).RENVEVIADefaultColor = localColor
+                        ToolboxData(i).AFTDefaultColor = localColor
                     Else
-                        ToolboxData(i).RENVEVIADefaultColor = Color.Gainsboro
+                        ToolboxData(i).AFTDefaultColor = Color.Gainsboro
                     End If
 
                 Case JunctionTypeEnum.BRANCH
-                    ToolboxData(i).RENVEVIAPosition = 1
-                    ToolboxData(i).RENVEVIADefaultIcon = 8
+                    ToolboxData(i).AFTPosition = 1
+                    ToolboxData(i).AFTDefaultIcon = 8
                     If Not localColor.IsEmpty Then
-                        ToolboxData(i).RENVEVIADefaultColor = localColor
+                        ToolboxData(i).AFTDefaultColor = localColor
                     Else
-                        ToolboxData(i).RENVEVIADefaultColor = Color.Gainsboro
+                        ToolboxData(i).AFTDefaultColor = Color.Gainsboro
                     End If
 
                 Case JunctionTypeEnum.CHECK_VALVE
-                    ToolboxData(i).RENVEVIAPosition = 10
-                    ToolboxData(i).RENVEVIADefaultIcon = 3
+                    ToolboxData(i).AFTPosition = 10
+                    ToolboxData(i).AFTDefaultIcon = 3
                     If Not localColor.IsEmpty Then
-                        ToolboxData(i).RENVEVIADefaultColor = localColor
+                        ToolboxData(i).AFTDefaultColor = localColor
                     Else
-                        ToolboxData(i).RENVEVIADefaultColor = Color.Gainsboro
+                        ToolboxData(i).AFTDefaultColor = Color.Gainsboro
                     End If
 
                 Case JunctionTypeEnum.CONTROL_VALVE
-                    ToolboxData(i).RENVEVIAPosition = 9
-                    ToolboxData(i).RENVEVIADefaultIcon = 6
+                    ToolboxData(i).AFTPosition = 9
+                    ToolboxData(i).AFTDefaultIcon = 6
                     If Not localColor.IsEmpty Then
-                        ToolboxData(i).RENVEVIADefaultColor = localColor
+                        ToolboxData(i).AFTDefaultColor = localColor
                     Else
-                        ToolboxData(i).RENVEVIADefaultColor = Color.Lime
+                        ToolboxData(i).AFTDefaultColor = Color.Lime
                     End If
 
                 Case JunctionTypeEnum.DEAD_END
-                    ToolboxData(i).RENVEVIAPosition = 13
-                    ToolboxData(i).RENVEVIADefaultIcon = 3
+                    ToolboxData(i).AFTPosition = 13
+                    ToolboxData(i).AFTDefaultIcon = 3
                     If Not localColor.IsEmpty Then
-                        ToolboxData(i).RENVEVIADefaultColor = localColor
+                        ToolboxData(i).AFTDefaultColor = localColor
                     Else
-                        ToolboxData(i).RENVEVIADefaultColor = Color.Gainsboro
+                        ToolboxData(i).AFTDefaultColor = Color.Gainsboro
                     End If
 
                 Case JunctionTypeEnum.ELBOW
-                    ToolboxData(i).RENVEVIAPosition = 6
-                    ToolboxData(i).RENVEVIADefaultIcon = 3
+                    ToolboxData(i).AFTPosition = 6
+                    ToolboxData(i).AFTDefaultIcon = 3
                     If Not localColor.IsEmpty Then
-                        ToolboxData(i).RENVEVIADefaultColor = localColor
+                        ToolboxData(i).AFTDefaultColor = localColor
                     Else
-                        ToolboxData(i).RENVEVIADefaultColor = Color.Gainsboro
+                        ToolboxData(i).AFTDefaultColor = Color.Gainsboro
                     End If
 
                 Case JunctionTypeEnum.FLOW_KNOWN
-                    ToolboxData(i).RENVEVIAPosition = 3
-                    ToolboxData(i).RENVEVIADefaultIcon = 24
+                    ToolboxData(i).AFTPosition = 3
+                    ToolboxData(i).AFTDefaultIcon = 24
                     If Not localColor.IsEmpty Then
-                        ToolboxData(i).RENVEVIADefaultColor = localColor
+                        ToolboxData(i).AFTDefaultColor = localColor
                     Else
-                        ToolboxData(i).RENVEVIADefaultColor = Color.NavajoWhite
+                        ToolboxData(i).AFTDefaultColor = Color.NavajoWhite
                     End If
 
-                Case JunctionTypeEnum.GENERALCOMPONENT
-                    ToolboxData(i).RENVEVIAPosition = 23
-                    ToolboxData(i).RENVEVIADefaultIcon = 3
+                Case JunctionTypeEnum.GENCOMP
+                    ToolboxData(i).AFTPosition = 23
+                    ToolboxData(i).AFTDefaultIcon = 3
                     If Not localColor.IsEmpty Then
-                        ToolboxData(i).RENVEVIADefaultColor = localColor
+                        ToolboxData(i).AFTDefaultColor = localColor
                     Else
-                        ToolboxData(i).RENVEVIADefaultColor = Color.Gainsboro
+                        ToolboxData(i).AFTDefaultColor = Color.Gainsboro
                     End If
 
-                Case JunctionTypeEnum.HEAT_EXCHANGER
-                    ToolboxData(i).RENVEVIAPosition = 17
-                    ToolboxData(i).RENVEVIADefaultIcon = 4
+                Case JunctionTypeEnum.HEAT_EXCH
+                    ToolboxData(i).AFTPosition = 17
+                    ToolboxData(i).AFTDefaultIcon = 4
                     If Not localColor.IsEmpty Then
-                        ToolboxData(i).RENVEVIADefaultColor = localColor
+                        ToolboxData(i).AFTDefaultColor = localColor
                     Else
-                        ToolboxData(i).RENVEVIADefaultColor = Color.Red
+                        ToolboxData(i).AFTDefaultColor = Color.Red
                     End If
 
-                Case JunctionTypeEnum.STRAINER
-                    ToolboxData(i).RENVEVIAPosition = 20
-                    ToolboxData(i).RENVEVIADefaultIcon = 2
+                Case JunctionTypeEnum.JET_PUMP
+                    ToolboxData(i).AFTPosition = 20
+                    ToolboxData(i).AFTDefaultIcon = 2
                     If Not localColor.IsEmpty Then
-                        ToolboxData(i).RENVEVIADefaultColor = localColor
+                        ToolboxData(i).AFTDefaultColor = localColor
                     Else
-                        ToolboxData(i).RENVEVIADefaultColor = Color.Gainsboro
+                        ToolboxData(i).AFTDefaultColor = Color.Gainsboro
                     End If
 
                 Case JunctionTypeEnum.ORIFICE
-                    ToolboxData(i).RENVEVIAPosition = 14
-                    ToolboxData(i).RENVEVIADefaultIcon = 3
+                    ToolboxData(i).AFTPosition = 14
+                    ToolboxData(i).AFTDefaultIcon = 3
                     If Not localColor.IsEmpty Then
-                        ToolboxData(i).RENVEVIADefaultColor = localColor
+                        ToolboxData(i).AFTDefaultColor = localColor
                     Else
-                        ToolboxData(i).RENVEVIADefaultColor = Color.Gainsboro
+                        ToolboxData(i).AFTDefaultColor = Color.Gainsboro
                     End If
 
                 Case JunctionTypeEnum.PRESSURE_KNOWN
-                    ToolboxData(i).RENVEVIAPosition = 4
-                    ToolboxData(i).RENVEVIADefaultIcon = 13
+                    ToolboxData(i).AFTPosition = 4
+                    ToolboxData(i).AFTDefaultIcon = 13
                     If Not localColor.IsEmpty Then
-                        ToolboxData(i).RENVEVIADefaultColor = localColor
+                        ToolboxData(i).AFTDefaultColor = localColor
                     Else
-                        ToolboxData(i).RENVEVIADefaultColor = Color.DarkBlue
+                        ToolboxData(i).AFTDefaultColor = Color.DarkBlue
                     End If
 
                 Case JunctionTypeEnum.PUMP
-                    ToolboxData(i).RENVEVIAPosition = 19
-                    ToolboxData(i).RENVEVIADefaultIcon = 14
+                    ToolboxData(i).AFTPosition = 19
+                    ToolboxData(i).AFTDefaultIcon = 14
                     If Not localColor.IsEmpty Then
-                        ToolboxData(i).RENVEVIADefaultColor = localColor
+                        ToolboxData(i).AFTDefaultColor = localColor
                     Else
-                        ToolboxData(i).RENVEVIADefaultColor = Color.Yellow
+                        ToolboxData(i).AFTDefaultColor = Color.Yellow
                     End If
 
                 Case JunctionTypeEnum.RELIEF_VALVE
-                    ToolboxData(i).RENVEVIAPosition = 11
-                    ToolboxData(i).RENVEVIADefaultIcon = 3
+                    ToolboxData(i).AFTPosition = 11
+                    ToolboxData(i).AFTDefaultIcon = 3
                     If Not localColor.IsEmpty Then
-                        ToolboxData(i).RENVEVIADefaultColor = localColor
+                        ToolboxData(i).AFTDefaultColor = localColor
                     Else
-                        ToolboxData(i).RENVEVIADefaultColor = Color.Gainsboro
+                        ToolboxData(i).AFTDefaultColor = Color.Gainsboro
                     End If
 
                 Case JunctionTypeEnum.TANK
-                    ToolboxData(i).RENVEVIAPosition = 2
-                    ToolboxData(i).RENVEVIADefaultIcon = 51
+                    ToolboxData(i).AFTPosition = 2
+                    ToolboxData(i).AFTDefaultIcon = 51
                     If Not localColor.IsEmpty Then
-                        ToolboxData(i).RENVEVIADefaultColor = localColor
+                        ToolboxData(i).AFTDefaultColor = localColor
                     Else
-                        ToolboxData(i).RENVEVIADefaultColor = Color.Cyan
+                        ToolboxData(i).AFTDefaultColor = Color.Cyan
                     End If
 
-                Case JunctionTypeEnum.SCREEN
-                    ToolboxData(i).RENVEVIAPosition = 16
-                    ToolboxData(i).RENVEVIADefaultIcon = 3
+                Case JunctionTypeEnum.SCREEN_LOSS
+                    ToolboxData(i).AFTPosition = 16
+                    ToolboxData(i).AFTDefaultIcon = 3
                     If Not localColor.IsEmpty Then
-                        ToolboxData(i).RENVEVIADefaultColor = localColor
+                        ToolboxData(i).AFTDefaultColor = localColor
                     Else
-                        ToolboxData(i).RENVEVIADefaultColor = Color.Gainsboro
+                        ToolboxData(i).AFTDefaultColor = Color.Gainsboro
                     End If
 
                 Case JunctionTypeEnum.SPRAY
-                    ToolboxData(i).RENVEVIAPosition = 18
-                    ToolboxData(i).RENVEVIADefaultIcon = 5
+                    ToolboxData(i).AFTPosition = 18
+                    ToolboxData(i).AFTDefaultIcon = 5
                     If Not localColor.IsEmpty Then
-                        ToolboxData(i).RENVEVIADefaultColor = localColor
+                        ToolboxData(i).AFTDefaultColor = localColor
                     Else
-                        ToolboxData(i).RENVEVIADefaultColor = Color.Gainsboro
+                        ToolboxData(i).AFTDefaultColor = Color.Gainsboro
                     End If
 
-                Case JunctionTypeEnum.TEEWYE
-                    ToolboxData(i).RENVEVIAPosition = 7
-                    ToolboxData(i).RENVEVIADefaultIcon = 3
+                Case JunctionTypeEnum.TEE_AND_WYE
+                    ToolboxData(i).AFTPosition = 7
+                    ToolboxData(i).AFTDefaultIcon = 3
                     If Not localColor.IsEmpty Then
-                        ToolboxData(i).RENVEVIADefaultColor = localColor
+                        ToolboxData(i).AFTDefaultColor = localColor
                     Else
-                        ToolboxData(i).RENVEVIADefaultColor = Color.Gainsboro
+                        ToolboxData(i).AFTDefaultColor = Color.Gainsboro
                     End If
 
                 Case JunctionTypeEnum.THREE_WAY_VALVE
-                    ToolboxData(i).RENVEVIAPosition = 12
-                    ToolboxData(i).RENVEVIADefaultIcon = 3
+                    ToolboxData(i).AFTPosition = 12
+                    ToolboxData(i).AFTDefaultIcon = 3
                     If Not localColor.IsEmpty Then
-                        ToolboxData(i).RENVEVIADefaultColor = localColor
+                        ToolboxData(i).AFTDefaultColor = localColor
                     Else
-                        ToolboxData(i).RENVEVIADefaultColor = Color.Gainsboro
+                        ToolboxData(i).AFTDefaultColor = Color.Gainsboro
                     End If
 
                 Case JunctionTypeEnum.VALVE
-                    ToolboxData(i).RENVEVIAPosition = 8
-                    ToolboxData(i).RENVEVIADefaultIcon = 3
+                    ToolboxData(i).AFTPosition = 8
+                    ToolboxData(i).AFTDefaultIcon = 3
                     If Not localColor.IsEmpty Then
-                        ToolboxData(i).RENVEVIADefaultColor = localColor
+                        ToolboxData(i).AFTDefaultColor = localColor
                     Else
-                        ToolboxData(i).RENVEVIADefaultColor = Color.Gainsboro
+                        ToolboxData(i).AFTDefaultColor = Color.Gainsboro
                     End If
 
                 Case JunctionTypeEnum.VENTURI
-                    ToolboxData(i).RENVEVIAPosition = 15
-                    ToolboxData(i).RENVEVIADefaultIcon = 3
+                    ToolboxData(i).AFTPosition = 15
+                    ToolboxData(i).AFTDefaultIcon = 3
                     If Not localColor.IsEmpty Then
-                        ToolboxData(i).RENVEVIADefaultColor = localColor
+                        ToolboxData(i).AFTDefaultColor = localColor
                     Else
-                        ToolboxData(i).RENVEVIADefaultColor = Color.Gainsboro
+                        ToolboxData(i).AFTDefaultColor = Color.Gainsboro
                     End If
 
-                Case JunctionTypeEnum.CONTROL
-                    ToolboxData(i).RENVEVIAPosition = 22
-                    ToolboxData(i).RENVEVIADefaultIcon = 3
+                Case JunctionTypeEnum.SEPARATOR_JCT
+                    ToolboxData(i).AFTPosition = 22
+                    ToolboxData(i).AFTDefaultIcon = 3
                     If Not localColor.IsEmpty Then
-                        ToolboxData(i).RENVEVIADefaultColor = localColor
+                        ToolboxData(i).AFTDefaultColor = localColor
                     Else
-                        ToolboxData(i).RENVEVIADefaultColor = Color.Gainsboro
+                        ToolboxData(i).AFTDefaultColor = Color.Gainsboro
                     End If
 
-                Case JunctionTypeEnum.SERIES_COMPONENT
-                    ToolboxData(i).RENVEVIAPosition = 21
-                    ToolboxData(i).RENVEVIADefaultIcon = 2
+                Case JunctionTypeEnum.VOLUME_BALANCE
+                    ToolboxData(i).AFTPosition = 21
+                    ToolboxData(i).AFTDefaultIcon = 2
                     If Not localColor.IsEmpty Then
-                        ToolboxData(i).RENVEVIADefaultColor = localColor
+                        ToolboxData(i).AFTDefaultColor = localColor
                     Else
-                        ToolboxData(i).RENVEVIADefaultColor = Color.Gainsboro
+                        ToolboxData(i).AFTDefaultColor = Color.Gainsboro
                     End If
 
                 ' Unlisted types get position 0. Their program default colour is left as it was,
                 ' and that value is still copied to the user colour below.
                 Case Else
-                    ToolboxData(i).RENVEVIAPosition = 0
+                    ToolboxData(i).AFTPosition = 0
             End Select
-            ToolboxData(i).RENVEVIADefaultRotation = 0
+            ToolboxData(i).AFTDefaultRotation = 0
 
             ' The user settings are reset to the program defaults, so calling this discards any
             ' toolbox customisation.
-            ToolboxData(i).Position = ToolboxData(i).RENVEVIAPosition
-            ToolboxData(i).UserDefaultIcon = ToolboxData(i).RENVEVIADefaultIcon
-            ToolboxData(i).UserDefaultRotation = ToolboxData(i).RENVEVIADefaultRotation
-            ToolboxData(i).UserDefaultColor = ToolboxData(i).RENVEVIADefaultColor
+            ToolboxData(i).Position = ToolboxData(i).AFTPosition
+            ToolboxData(i).UserDefaultIcon = ToolboxData(i).AFTDefaultIcon
+            ToolboxData(i).UserDefaultRotation = ToolboxData(i).AFTDefaultRotation
+            ToolboxData(i).UserDefaultColor = ToolboxData(i).AFTDefaultColor
         Next i
 
         ' Only slot 1 shows a shortcut button and label by default.
@@ -514,9 +514,9 @@ Partial Module COMPDATA
             NumberOfComponentTypes(JctTypeFromString) = NumberOfComponentTypes(JctTypeFromString) + 1
             LocalArrayIndex = NumberOfComponentTypes(JctTypeFromString)
             ' Types with no case here still raise their count and get a JctTypeIndex, but are
-            ' stored in no per-type array. Examples are STRAINER, CONTROL and SERIES_COMPONENT.
+            ' stored in no per-type array. Examples are JET_PUMP, SEPARATOR_JCT and VOLUME_BALANCE.
             Select Case JctTypeFromString
-                Case JunctionTypeEnum.AREACHANGE
+                Case JunctionTypeEnum.AREA_CHANGE
                     ReDim Preserve JctAreaChange(LocalArrayIndex)
                     JctAreaChange(LocalArrayIndex) = JctObj(JctIndex)
 
@@ -544,11 +544,11 @@ Partial Module COMPDATA
                     ReDim Preserve JctFlowKnown(LocalArrayIndex)
                     JctFlowKnown(LocalArrayIndex) = JctObj(JctIndex)
 
-                Case JunctionTypeEnum.GENERALCOMPONENT
+                Case JunctionTypeEnum.GENCOMP
                     ReDim Preserve JctGenComp(LocalArrayIndex)
                     JctGenComp(LocalArrayIndex) = JctObj(JctIndex)
 
-                Case JunctionTypeEnum.HEAT_EXCHANGER
+                Case JunctionTypeEnum.HEAT_EXCH
                     ReDim Preserve JctHeatExch(LocalArrayIndex)
                     JctHeatExch(LocalArrayIndex) = JctObj(JctIndex)
 
@@ -572,7 +572,7 @@ Partial Module COMPDATA
                     ReDim Preserve JctTank(LocalArrayIndex)
                     JctTank(LocalArrayIndex) = JctObj(JctIndex)
 
-                Case JunctionTypeEnum.SCREEN
+                Case JunctionTypeEnum.SCREEN_LOSS
                     ReDim Preserve JctScreen(LocalArrayIndex)
                     JctScreen(LocalArrayIndex) = JctObj(JctIndex)
 
@@ -580,7 +580,7 @@ Partial Module COMPDATA
                     ReDim Preserve JctSpray(LocalArrayIndex)
                     JctSpray(LocalArrayIndex) = JctObj(JctIndex)
 
-                Case JunctionTypeEnum.TEEWYE
+                Case JunctionTypeEnum.TEE_AND_WYE
                     ReDim Preserve JctTeeWye(LocalArrayIndex)
                     JctTeeWye(LocalArrayIndex) = JctObj(JctIndex)
 
@@ -682,7 +682,7 @@ Partial Module COMPDATA
 
             Case 16 : ConvertA2JctType = JunctionTypeEnum.PUMP
 
-            Case 17 : ConvertA2JctType = JunctionTypeEnum.GENERALCOMPONENT
+            Case 17 : ConvertA2JctType = JunctionTypeEnum.GENCOMP
 
             Case Else : ConvertA2JctType = OrigJctType
         End Select

@@ -738,7 +738,7 @@ Partial Module COMPDATA
 
         'default unit system
         'default to US units
-        ParameterData.UnitSystem = UnitsSystems.UnitsSystemEnglish
+        ParameterData.UnitSystem = unitsystemEnum.unitsystemEnglish
         ParameterData.SIDefault = False
 
         'defult to using the first unit in the list of units for each defined quanitity as the system default
@@ -748,6 +748,56 @@ Partial Module COMPDATA
         For i = 0 To 40
             ParameterData.PreferredUnits(i) = UNITS.GetDefaultUnits(i, ParameterData.UnitSystem)
         Next
+    End Sub
+
+    '<summary>Sets grid color defaults</summary>
+    Friend Sub SetGridHeaderColorDefaults(ByRef TempHeaderColor As System.Drawing.Color, ByRef TempFixedColor As System.Drawing.Color)
+        Dim aftColor As System.Drawing.Color
+        Dim aftColor2 As System.Drawing.Color
+        ' A new renderer is made on each call just to read its colour table.
+        Dim AFTRenderSys As AFTToolstripRendererSystem = New AFTToolstripRendererSystem
+        aftColor = AFTRenderSys.ColorTable.ToolStripGradientBegin
+        ' Both outputs take ToolStripGradientBegin, so the header and fixed-column colours start
+        ' out the same.
+        aftColor2 = AFTRenderSys.ColorTable.ToolStripGradientBegin
+        TempHeaderColor = aftColor
+        TempFixedColor = aftColor2
+    End Sub
+
+    '^sets general default data preferences for model
+    Friend Sub LoadMDDefaults()
+        Dim i As Integer
+        Dim aftColor As System.Drawing.Color
+        Dim aftColor2 As System.Drawing.Color
+        'pipe and junction defaults for IDs and Descriptions
+        GeneralPipeDataObj.SetMDDefaults()
+        AllJctTypeObj.SetMDDefaults()
+
+        'basic preferences
+        With MDPref
+            .MDDisplayType = MDDisplayTypeEnum.mddisplaytypeCurrentOnly
+            .NumScenarioColors = 3
+            ' The array runs from 0 to 3, but only elements 1 to 3 get colours, so element 0 keeps
+            ' its default value.
+            ReDim .ScenarioColors(0 To .NumScenarioColors) 'initializes scenario colors to default palette
+            .ScenarioColors(1) = Color.LightBlue
+            .ScenarioColors(2) = Color.Wheat
+            .ScenarioColors(3) = Color.White
+            ' The grid colours come from the toolstrip renderer, so the grid headers match the
+            ' toolstrip look.
+            SetGridHeaderColorDefaults(aftColor, aftColor2)
+            .HeaderColor = aftColor
+            .FixedColColor = aftColor2
+            .ShowGridsBW = False
+            .DataChangeColor = Color.LightGreen
+            .DataChangeType = 1
+            .PipeElevStyle = 0
+            .ShowJctRawData = 0
+            .ShowDesignAlerts = 0
+            .ShowForceSets = 0
+            .IncludeBillOfMaterials = 0
+            .ShowJctConnectors = False
+        End With
     End Sub
 
 End Module

@@ -7,7 +7,7 @@ Friend Class ControlState
     Private mControl As Control
     Private mText As String
     Private mChecked As Boolean
-    Private mSelectedorChecked As New List(Of RENVEVIAListItem)
+    Private mSelectedorChecked As New List(Of AFTListItem)
     Private mEnabled As Boolean
 
     Friend ReadOnly Property Control() As Control
@@ -30,7 +30,7 @@ Friend Class ControlState
             Return mEnabled
         End Get
     End Property
-    Public ReadOnly Property SelectedorCheckedItems() As List(Of RENVEVIAListItem)
+    Public ReadOnly Property SelectedorCheckedItems() As List(Of AFTListItem)
         Get
             Return mSelectedorChecked
         End Get
@@ -51,18 +51,18 @@ Friend Class ControlState
                 Case TypeOf C Is RadioButton
                     mChecked = props(2)
                     mEnabled = props(3)
-                Case TypeOf C Is RENVEVIAComboBox
+                Case TypeOf C Is AFTComboBox
                     ' Combo boxes keep only the item name, with value -1, because SetControl
                     ' selects by name.
-                    mSelectedorChecked.Add(New RENVEVIAListItem(props(2), -1))
+                    mSelectedorChecked.Add(New AFTListItem(props(2), -1))
                     mEnabled = props(3)
-                Case TypeOf C Is RENVEVIAListBox
-                    Dim alb As RENVEVIAListBox = CType(C, RENVEVIAListBox)
+                Case TypeOf C Is AFTListBox
+                    Dim alb As AFTListBox = CType(C, AFTListBox)
                     Dim arrstr() As String = props(2).Split(",")
                     Dim typestr As String = ""
                     If C.Tag Is Nothing Then
                     Else
-                        typestr = ToUpperRENVEVIA(C.Tag.ToString).Trim
+                        typestr = ToUpperAFT(C.Tag.ToString).Trim
                     End If
 
                     ' A Tag containing FILL means the list is rebuilt from saved items, each
@@ -71,27 +71,27 @@ Friend Class ControlState
                     If typestr.Contains("FILL") Then
                         For Each s As String In arrstr
                             Dim v() As String = s.Split(Chr(20))
-                            Try : mSelectedorChecked.Add(New RENVEVIAListItem(v(0), CType(v(1), Integer)))
+                            Try : mSelectedorChecked.Add(New AFTListItem(v(0), CType(v(1), Integer)))
                             Catch ex As Exception : End Try
                         Next
                     Else
                         For Each s As String In arrstr
-                            mSelectedorChecked.Add(New RENVEVIAListItem(s, CType(s, Integer)))
+                            mSelectedorChecked.Add(New AFTListItem(s, CType(s, Integer)))
                         Next
                     End If
                     mEnabled = props(3)
-                Case TypeOf C Is RENVEVIACheckedListBox
-                    Dim acl As RENVEVIACheckedListBox = CType(C, RENVEVIACheckedListBox)
+                Case TypeOf C Is AFTCheckedListBox
+                    Dim acl As AFTCheckedListBox = CType(C, AFTCheckedListBox)
                     Dim arrstr() As String = props(2).Split(",")
                     For Each s As String In arrstr
-                        mSelectedorChecked.Add(New RENVEVIAListItem(s, CType(s, Integer)))
+                        mSelectedorChecked.Add(New AFTListItem(s, CType(s, Integer)))
                     Next
                     mEnabled = props(3)
                 Case TypeOf C Is C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
                     ' Grid entries are row texts, matched later against column 1.
                     Dim arrstr() As String = props(2).Split(",")
                     For Each s As String In arrstr
-                        mSelectedorChecked.Add(New RENVEVIAListItem(s, -1))
+                        mSelectedorChecked.Add(New AFTListItem(s, -1))
                     Next
                     mEnabled = props(3)
             End Select
@@ -112,55 +112,55 @@ Friend Class ControlState
                 CType(mControl, CheckBox).Checked = mChecked
             Case GetType(RadioButton)
                 CType(mControl, RadioButton).Checked = mChecked
-            Case GetType(RENVEVIAComboBox)
-                CType(mControl, RENVEVIAComboBox).RENVEVIAListSetSelectedItem(mSelectedorChecked(0).Name)
-            Case GetType(RENVEVIAListBox)
-                Dim alb As RENVEVIAListBox = CType(mControl, RENVEVIAListBox)
+            Case GetType(AFTComboBox)
+                CType(mControl, AFTComboBox).AFTListSetSelectedItem(mSelectedorChecked(0).Name)
+            Case GetType(AFTListBox)
+                Dim alb As AFTListBox = CType(mControl, AFTListBox)
                 alb.SelectedIndex = -1
                 Dim typestr As String = ""
                 If alb.Tag Is Nothing Then
                 Else
-                    typestr = ToUpperRENVEVIA(alb.Tag.ToString).Trim
+                    typestr = ToUpperAFT(alb.Tag.ToString).Trim
                 End If
 
                 If typestr.Contains("FILL") Then
                     alb.BindStart()
-                    For Each newItem As RENVEVIAListItem In mSelectedorChecked
+                    For Each newItem As AFTListItem In mSelectedorChecked
                         ' A J in the Tag means Chr(18) separated names checked with
                         ' JctIndexFromTag; other FILL lists use Chr(19) and PipeIndexFromTag. Only
                         ' items whose lookup is above 0 are re-added, with the separator shown as
                         ' a space or tab.
                         If typestr.Contains("J") Then
                             Dim v() As String = newItem.Name.Split(Chr(18))
-                            If JctIndexFromTag(CType(v(0), Integer)) > 0 Then alb.RENVEVIAListAdd(newItem.Name.Replace(Chr(18), " "), newItem.Value)
+                            If JctIndexFromTag(CType(v(0), Integer)) > 0 Then alb.AFTListAdd(newItem.Name.Replace(Chr(18), " "), newItem.Value)
                         Else
                             Dim v() As String = newItem.Name.Split(Chr(19))
-                            If PipeIndexFromTag(CType(v(0), Integer)) > 0 Then alb.RENVEVIAListAdd(newItem.Name.Replace(Chr(19), Chr(9)), newItem.Value)
+                            If PipeIndexFromTag(CType(v(0), Integer)) > 0 Then alb.AFTListAdd(newItem.Name.Replace(Chr(19), Chr(9)), newItem.Value)
                         End If
                     Next
                     alb.BindEnd()
                 Else
-                    For Each newItem As RENVEVIAListItem In mSelectedorChecked
-                        alb.RENVEVIAListSetSelectedItem(newItem.Value)
+                    For Each newItem As AFTListItem In mSelectedorChecked
+                        alb.AFTListSetSelectedItem(newItem.Value)
                         ' If the saved value did not get selected, the alternative from
                         ' GetParameterValue is tried.
-                        If CType(alb.SelectedItem, RENVEVIAListItem).Value <> newItem.Value Then
-                            alb.RENVEVIAListSetSelectedItem(GetParameterValue(newItem.Value))
+                        If CType(alb.SelectedItem, AFTListItem).Value <> newItem.Value Then
+                            alb.AFTListSetSelectedItem(GetParameterValue(newItem.Value))
                         End If
                     Next
                 End If
-            Case GetType(RENVEVIACheckedListBox)
-                Dim acl As RENVEVIACheckedListBox = CType(mControl, RENVEVIACheckedListBox)
+            Case GetType(AFTCheckedListBox)
+                Dim acl As AFTCheckedListBox = CType(mControl, AFTCheckedListBox)
                 acl.SelectedIndex = -1
                 ' All checks are cleared first so only saved items end checked; the last saved
                 ' item becomes the selection.
                 For i As Integer = 0 To acl.Items.Count - 1
                     acl.SetItemChecked(i, False)
                 Next
-                For Each newItem As RENVEVIAListItem In mSelectedorChecked
-                    acl.SetItemChecked(acl.RENVEVIAListGetIndex(newItem.Value), True)
+                For Each newItem As AFTListItem In mSelectedorChecked
+                    acl.SetItemChecked(acl.AFTListGetIndex(newItem.Value), True)
                 Next
-                If mSelectedorChecked.Count > 0 Then acl.SelectedIndex = acl.RENVEVIAListGetIndex(mSelectedorChecked(mSelectedorChecked.Count - 1).Value)
+                If mSelectedorChecked.Count > 0 Then acl.SelectedIndex = acl.AFTListGetIndex(mSelectedorChecked(mSelectedorChecked.Count - 1).Value)
             Case GetType(C1.Win.C1FlexGrid.Classic.C1FlexGridClassic)
                 Dim fg As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic = CType(mControl, C1.Win.C1FlexGrid.Classic.C1FlexGridClassic)
                 ' Row 0 is skipped. Every row whose column 1 text equals a saved name gets
@@ -168,7 +168,7 @@ Friend Class ControlState
                 For i As Integer = 1 To fg.Rows - 1
                     fg.SetCellCheck(i, 0, C1.Win.C1FlexGrid.CheckEnum.Unchecked)
                 Next
-                For Each newItem As RENVEVIAListItem In mSelectedorChecked
+                For Each newItem As AFTListItem In mSelectedorChecked
                     For rowX As Integer = 1 To fg.Rows - 1
                         If fg.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpText, rowX, 1) = newItem.Name Then
                             fg.SetCellCheck(rowX, 0, C1.Win.C1FlexGrid.CheckEnum.Checked)

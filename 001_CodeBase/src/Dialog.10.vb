@@ -46,7 +46,7 @@ Partial Module Dialog
 			Else
 				ErrorMessage = "The following error occurred while opening the file:" & vbCrLf & vbCrLf
 				ErrorMessage = ErrorMessage & Space(6) & CMDialogErrorCheck(Err.Number)
-				MsgBox(ErrorMessage, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, RENVEVIAAppName)
+				MsgBox(ErrorMessage, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, AFTAppName)
 			End If
 			BrowseToFile = System.Windows.Forms.DialogResult.Cancel
 		End If

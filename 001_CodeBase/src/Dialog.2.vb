@@ -32,7 +32,7 @@ Partial Module Dialog
         FilePos = 0
 
         ' These two application names start with a vowel and take "an".
-        If OrigFileAppNum = appNumberArrow Or OrigFileAppNum = appNumberImpulse Then
+        If OrigFileAppNum = appNumbers.appNumberArrow Or OrigFileAppNum = appNumbers.appNumberImpulse Then
             Message = "You are trying to open an " & GetAppNameFromNumber(OrigFileAppNum)
         Else
             Message = "You are trying to open a " & GetAppNameFromNumber(OrigFileAppNum)
@@ -40,7 +40,7 @@ Partial Module Dialog
         ' "##.0" always shows one decimal, e.g. 7 gives "7.0", and 10.5 gives "10.5".
         Message = Message & " " & Trim(Format(OrigFileVer, "##.0")) & " file in " & GetAppNameFromNumber(GetAppNumber(""))
         Message = Message & ". Some data may not be able to be converted. Do you want to continue?"
-        Response = MsgBox(Message, MsgBoxStyle.Question + MsgBoxStyle.YesNo, RENVEVIAAppName)
+        Response = MsgBox(Message, MsgBoxStyle.Question + MsgBoxStyle.YesNo, AFTAppName)
         If Response = MsgBoxResult.No Then
             ErrorFlag = 1
             Exit Sub
@@ -50,7 +50,7 @@ Partial Module Dialog
             Call NEWLoadHeadingData(FileNum, Heading, Length, False, False, True)
             ' The CST flag is read only from Fathom files of version 7 or earlier; otherwise it
             ' stays False.
-            If OrigFileAppNum = appNumberFathom And OrigFileVer <= 7 Then
+            If OrigFileAppNum = appNumbers.appNumberFathom And OrigFileVer <= 7 Then
                 Call GetInputLine("CST Use", FilePos, InputVal, ErrMsg)
                 If FilePos > 0 Then
                     UseCST = CBoolean(InputVal)
@@ -296,9 +296,9 @@ Partial Module Dialog
                 ' only on the success path.
                 Call FileClose(FileNum)
                 Cursor.Current = Cursors.Default
-                Message = "When the file is saved it will be in " & RENVEVIAAppNameVer & " format. "
+                Message = "When the file is saved it will be in " & AFTAppNameVer & " format. "
                 Message = Message & "Do you want to rename the file with .ARO extension?"
-                Response = MsgBox(Message, MsgBoxStyle.Question + MsgBoxStyle.YesNo, RENVEVIAAppName)
+                Response = MsgBox(Message, MsgBoxStyle.Question + MsgBoxStyle.YesNo, AFTAppName)
                 If Response = MsgBoxResult.Yes Then
                     ' The last three characters are replaced, which assumes a three-letter
                     ' extension: "net.abc" becomes "net.aro". The lower-case extension is written
@@ -315,7 +315,7 @@ Partial Module Dialog
 ' still names the last step, so the user sees which section failed.
 ReadErrorGUI:
                 Cursor.Current = Cursors.Default
-                Message = "An error occurred reading file into " & RENVEVIAAppName & "."
+                Message = "An error occurred reading file into " & AFTAppName & "."
                 ' A positive Err.Number means a runtime error is pending, and its description is
                 ' added to the message.
                 If Err.Number > 0 Then

@@ -37,7 +37,7 @@ Partial Module Dialog
         Dim PrintedModelReference As Boolean
         Dim FillChar As String
         Dim ChParPipingGrid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
-        Dim ChParPipingList As RENVEVIAListBox
+        Dim ChParPipingList As AFTListBox
         Dim PageBreakItemExists As Boolean
         Dim ModelData As String, ModelDataLine As String
         Dim ItemText As String
@@ -327,10 +327,10 @@ NextJuncItem:
 
             If FORMMDI.PrimaryWindowActive = PrimaryWindowEnum.MODEL_DATA_WINDOW Then
                 .Title = "Save Model Data As"
-                .Filter = RENVEVIAAppName & " Input (*." & FileExtDescriptor & ")|*." & FileExtDescriptor
+                .Filter = AFTAppName & " Input (*." & FileExtDescriptor & ")|*." & FileExtDescriptor
             Else
                 .Title = "Save Output As"
-                .Filter = RENVEVIAAppName & " Output (*." & FileExtDescriptor & ")|*." & FileExtDescriptor
+                .Filter = AFTAppName & " Output (*." & FileExtDescriptor & ")|*." & FileExtDescriptor
             End If
 
             .FilterIndex = 1
@@ -363,7 +363,7 @@ NextJuncItem:
             'Trap other errors
             ErrMsg$ = "The following error occurred while saving to file:" & vbCrLf & vbCrLf
             ErrMsg$ = ErrMsg$ & Space(6) & CMDialogErrorCheck(Err.Number)
-            MsgBox(ErrMsg$, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+            MsgBox(ErrMsg$, MsgBoxStyle.Exclamation, AFTAppName)
             Exit Sub
         Else
 

@@ -349,7 +349,7 @@ Partial Module Dialog
         Else
             SetBasicPrinterProperties(0)
             My.Forms.PrinterForm.PrimaryWindow = 4
-            PrintReport(PrinterMod.ExportEnum.ExportNone)
+            PrintReport(PrinterMod.ExportEnum.none)
             System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
         End If
     End Sub
@@ -358,7 +358,7 @@ Partial Module Dialog
         ' Prints the input window.
         My.Forms.PrinterForm.PrimaryWindow = 2
         SetBasicPrinterProperties(0)
-        PrintReport(PrinterMod.ExportEnum.ExportNone)
+        PrintReport(PrinterMod.ExportEnum.none)
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
     End Sub
 
@@ -372,7 +372,7 @@ Partial Module Dialog
         Else
             My.Forms.PrinterForm.PrimaryWindow = 3
             SetBasicPrinterProperties(0)
-            PrintReport(PrinterMod.ExportEnum.ExportNone)
+            PrintReport(PrinterMod.ExportEnum.none)
             System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
         End If
     End Sub

@@ -14,19 +14,19 @@ Partial Module Dialog
             Exit Sub
         End If
 
-        PrinterForm.PrimaryWindow = WindowEnum.winResults
-        SetBasicPrinterProperties(WindowEnum.winResults)
+        PrinterForm.PrimaryWindow = PrimaryWindowEnum.OUTPUT_WINDOW
+        SetBasicPrinterProperties(PrimaryWindowEnum.OUTPUT_WINDOW)
 
-        PrinterMod.PrintReport(PrinterMod.ExportEnum.exportEMPTY)
+        PrinterMod.PrintReport(PrinterMod.ExportEnum.none)
         Cursor.Current = System.Windows.Forms.Cursors.Default
     End Sub
     Public Sub PrintWorkspaceDialog()
         Try
             Dim FORM As New PrinterForm
-            FORM.PrimaryWindow = WindowEnum.winWorkspace
-            SetBasicPrinterProperties(WindowEnum.winWorkspace)
+            FORM.PrimaryWindow = PrimaryWindowEnum.WORKSPACE_WINDOW
+            SetBasicPrinterProperties(PrimaryWindowEnum.WORKSPACE_WINDOW)
 
-            PrinterMod.PrintReport(PrinterMod.ExportEnum.exportEMPTY)
+            PrinterMod.PrintReport(PrinterMod.ExportEnum.none)
             Cursor.Current = System.Windows.Forms.Cursors.Default
 
         Catch ex As Exception
@@ -75,7 +75,7 @@ Partial Module Dialog
                 FileNum = FreeFile()
                 FileOpen(FileNum, ProjectPathName, OpenMode.Output, OpenAccess.Default, OpenShare.Default, -1)
             Catch ex As Exception
-                MsgBox("Failed to open file (may be read-only): " & ProjectPathName, vbApplicationModal, RENVEVIAAppName)
+                MsgBox("Failed to open file (may be read-only): " & ProjectPathName, vbApplicationModal, AFTAppName)
                 Exit Sub
             End Try
         End If
@@ -83,7 +83,7 @@ Partial Module Dialog
         WriteXMLModelFile()
 
         FORMMDI.displayStatus("Saving File - Header Information")
-        PrintLine(FileNum, ToUpperRENVEVIA(GetAppVersionString(5)) & " " & ToUpperRENVEVIA(GetAppVersionString(1)) & " INPUT FILE")
+        PrintLine(FileNum, ToUpperAFT(GetAppVersionString(5)) & " " & ToUpperAFT(GetAppVersionString(1)) & " INPUT FILE")
         PrintLine(FileNum, "")
         PrintLine(FileNum, "[APPLICATION]")
         PrintLine(FileNum, "AppName= " & AppName)
@@ -422,11 +422,11 @@ Partial Module Dialog
         End With
     End Sub
 
-    Public Sub SaveOutputList(ByVal FileNum As Integer, ByVal List1 As RENVEVIAListBox)
+    Public Sub SaveOutputList(ByVal FileNum As Integer, ByVal List1 As AFTListBox)
         Dim i As Long
         With List1
-            For i = 0 To .RENVEVIAList.Count
-                Print(FileNum, .RENVEVIAList.Item(i))
+            For i = 0 To .AFTList.Count
+                Print(FileNum, .AFTList.Item(i))
             Next i
             Print(FileNum, "")
         End With

@@ -43,7 +43,7 @@ Partial Module Dialog
 		
 		tfile = "Checking " & AppName & " Version"
 		' Only the first line identifies which application wrote the file and which version.
-		ThisRecord = ToUpperRENVEVIA(RENVEVIAFiles(FileNum).Lines(0).Trim())
+		ThisRecord = ToUpperAFT(AFTFiles(FileNum).Lines(0).Trim())
 		
 		'   Is it RENVEVIA Arrow File?
 		
@@ -80,7 +80,7 @@ Partial Module Dialog
 			OrigFileAppNum = appNumbers.appNumberPSIM
 		Else
 			Cursor.Current = System.Windows.Forms.Cursors.Default
-			Msg = "Input file is not an " & RENVEVIAAppName & " input file."
+			Msg = "Input file is not an " & AFTAppName & " input file."
 			COMMON.ShowMessage(Msg, MessageBoxIcon.Information, MessageBoxButtons.OK, -1)
 			FileClose(FileNum)
 			ErrorFlag = -1
@@ -112,16 +112,16 @@ Partial Module Dialog
 			Cursor.Current = System.Windows.Forms.Cursors.Default
 			Msg = "Arrow Version 1 input files must be converted before they can be used."
 			Msg = Msg & vbNewLine & vbNewLine & "Please run the RENVEVIA File Conversion application located in the same folder as "
-			Msg = Msg & RENVEVIAAppName & ". Click Help for additional infomation."
+			Msg = Msg & AFTAppName & ". Click Help for additional infomation."
 			COMMON.ShowMessage(Msg, MessageBoxIcon.Exclamation, MsgBoxStyle.DefaultButton3 + MsgBoxStyle.Exclamation, -1)
 			ErrorFlag = -1
 			ReturnVal = False
 		ElseIf FileVer > GetAppVersion("") And (Not FileFromOtherApp) Then 
 			Cursor.Current = System.Windows.Forms.Cursors.Default
-			Msg = "Input file is from a later version of " & RENVEVIAAppName & " than " & Format(GetAppVersion(""), "#.0") & ", which you are currently running."
-			Msg = Msg & " Thus the file format may not be consistent with " & RENVEVIAAppName & " " & Format(GetAppVersion(""), "#.0") & ". Do you want to try"
+			Msg = "Input file is from a later version of " & AFTAppName & " than " & Format(GetAppVersion(""), "#.0") & ", which you are currently running."
+			Msg = Msg & " Thus the file format may not be consistent with " & AFTAppName & " " & Format(GetAppVersion(""), "#.0") & ". Do you want to try"
 			Msg = Msg & " to open the file anyway?"
-			Response = MsgBox(Msg, MsgBoxStyle.Question + MsgBoxStyle.OkCancel + MsgBoxStyle.AbortRetryIgnore, RENVEVIAAppName)
+			Response = MsgBox(Msg, MsgBoxStyle.Question + MsgBoxStyle.OkCancel + MsgBoxStyle.AbortRetryIgnore, AFTAppName)
 			If Response = MsgBoxResult.No Or Response = MsgBoxResult.Cancel Then
 				FileClose(FileNum)
 				ErrorFlag = -1

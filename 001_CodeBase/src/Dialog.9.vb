@@ -194,7 +194,7 @@ Partial Module Dialog
             End If
             If Len(MyMessage) > 0 Then
                 ' The header is prepended once, after every module's block has been collected.
-                MyMessage = LanguageObj.GetLangString(CodeBase.LangGroupEnum.langgroupRIGHTS_MANAGEMENT, "The following modules WERE USED in this model originally, but are NOT CURRENTLY ACTIVE in " & RENVEVIAAppName & ":") & vbCrLf & vbCrLf & MyMessage
+                MyMessage = LanguageObj.GetLangString(CodeBase.LangGroupEnum.langgroupRIGHTS_MANAGEMENT, "The following modules WERE USED in this model originally, but are NOT CURRENTLY ACTIVE in " & AFTAppName & ":") & vbCrLf & vbCrLf & MyMessage
                 ' A batch run asks nothing. If every needed module could be turned on, it goes on
                 ' silently with them active. If any could not, it restores the flags, reports and
                 ' returns False.
@@ -220,11 +220,11 @@ Partial Module Dialog
                         MyMessage = MyMessage & " " & LanguageObj.GetLangString(CodeBase.LangGroupEnum.langgroupRIGHTS_MANAGEMENT, "Are you sure you want to open this model and possibly lose data?")
                         ' DefaultButton2 makes Cancel the default, so pressing Enter does not
                         ' accept possible data loss.
-                        Answer = MsgBox(MyMessage, CType(MsgBoxStyle.OkCancel + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2, MsgBoxStyle), RENVEVIAAppName)
+                        Answer = MsgBox(MyMessage, CType(MsgBoxStyle.OkCancel + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2, MsgBoxStyle), AFTAppName)
                     Else
                         MyMessage = MyMessage & vbCrLf & vbCrLf & LanguageObj.GetLangString(CodeBase.LangGroupEnum.langgroupRIGHTS_MANAGEMENT, "It is safe to open this model.")
                         MyMessage = MyMessage & " " & LanguageObj.GetLangString(CodeBase.LangGroupEnum.langgroupRIGHTS_MANAGEMENT, "Do you want to OPEN the model and automatically ACTIVATE the required modules?")
-                        Answer = MsgBox(MyMessage, CType(MsgBoxStyle.OkCancel + MsgBoxStyle.Question, MsgBoxStyle), RENVEVIAAppName)
+                        Answer = MsgBox(MyMessage, CType(MsgBoxStyle.OkCancel + MsgBoxStyle.Question, MsgBoxStyle), AFTAppName)
                     End If
                     ' Cancel leaves the module flags as they were on entry, and the False result
                     ' tells the caller not to open the model.
@@ -285,14 +285,14 @@ Partial Module Dialog
             ' Example: GSC and SSL are enabled and neither is needed. The list is then "GSC
             ' module" and "SSL module", one per line, under the header.
             If Len(MyMessage) > 0 Then
-                MyMessage = LanguageObj.GetLangString(CodeBase.LangGroupEnum.langgroupRIGHTS_MANAGEMENT, "The following module(s) are active but are NOT NEEDED in " & RENVEVIAAppName & " for this model:") & vbCrLf & vbCrLf & MyMessage
+                MyMessage = LanguageObj.GetLangString(CodeBase.LangGroupEnum.langgroupRIGHTS_MANAGEMENT, "The following module(s) are active but are NOT NEEDED in " & AFTAppName & " for this model:") & vbCrLf & vbCrLf & MyMessage
                 MyMessage = MyMessage & vbCrLf & LanguageObj.GetLangString(CodeBase.LangGroupEnum.langgroupRIGHTS_MANAGEMENT, "It is recommended that they be deactivated to avoid additional pipe and junction parameters being required to define the model and to avoid future dependency on these modules after the model is saved.")
                 MyMessage = MyMessage & " " & LanguageObj.GetLangString(CodeBase.LangGroupEnum.langgroupRIGHTS_MANAGEMENT, "The modules may be reactivated from the Options menu.")
                 MyMessage = MyMessage & vbCrLf & vbCrLf & LanguageObj.GetLangString(CodeBase.LangGroupEnum.langgroupRIGHTS_MANAGEMENT, "Do you want to DEACTIVATE these modules?")
 
                 ' With no prompt in batch mode, the deactivations made above stand.
                 If Not BatchMode Then
-                    Answer = MsgBox(MyMessage, CType(MsgBoxStyle.YesNo + MsgBoxStyle.Question, MsgBoxStyle), RENVEVIAAppName)
+                    Answer = MsgBox(MyMessage, CType(MsgBoxStyle.YesNo + MsgBoxStyle.Question, MsgBoxStyle), AFTAppName)
                     If Answer = MsgBoxResult.No Then
                         GSCEnabled = GSCActive
                         XTSEnabled = XTSActive

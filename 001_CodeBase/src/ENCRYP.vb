@@ -136,7 +136,7 @@ ExitPoint:
             'Demo
             Select Case LType
                 Case 2
-                    GetUserInfoFromLicense = RENVEVIAAppName & " User"
+                    GetUserInfoFromLicense = AFTAppName & " User"
                 Case Else
                     GetUserInfoFromLicense = ""
             End Select

@@ -1534,14 +1534,6 @@ Module GlobalMod
         aftHASPErrorNoInteropDLL = 16
     End Enum
     
-    Public Enum aftHASPKeyType
-        aftHASPKeyTypeMax
-        aftHASPKeyTypeNet10
-        aftHASPKeyTypeNet50
-        aftHASPKeyTypeNet250
-        aftHASPKeyTypeTime
-    End Enum
-    
     Public Enum alternateLossMethodEnum
         alternateLossMethodNone = 0
         alternateLossMethod3K

@@ -163,4 +163,50 @@ Partial Module GlobalMod
     Public C1Color() As Color 'global c1 color variables - array
 #End Region
 
+#Region " Flags and helpers the dialogs and file routines use "
+    ' Developer switch: with ErrorTrap set, routines running in EXE_Mode skip their errors.
+    Public ErrorTrap As Boolean = True
+    ' Set while files are being converted in a batch, when no backups are made.
+    Public BatchFlagConvertFiles As Boolean
+    ' Read from the INI file (IOFILES); switch the pump station features and their menu.
+    Public EnableBrownGarnerelFeatures As Boolean
+    Public ShowBrownGarnerelMenu As Boolean
+
+    ' Prefix followed by the scenario's own name, the last part of its path.
+    Public Function GetTrimmedScenarioName(ByVal ScenarioPathName As String, Optional ByVal Prefix As String = "") As String
+        If ScenarioPathName Is Nothing Then ScenarioPathName = ""
+        Dim Separator As String = ScenarioMgr.ScenarioPathSeparator
+        If Not String.IsNullOrEmpty(Separator) Then
+            Dim Cut As Integer = InStrRev(ScenarioPathName, Separator)
+            If Cut > 0 Then ScenarioPathName = Mid(ScenarioPathName, Cut + Len(Separator))
+        End If
+        Return Prefix & ScenarioPathName
+    End Function
+#End Region
+
+#Region " Enums the other-version screens name "
+    ' ModelSavedFlag stays a Boolean (True = saved): the not-saved values are False.
+    Public Enum ModelSaveFlagEnum
+        modelNotSavedDoNotEraseOutput = 0
+        modelNotSavedEraseOutputRequired = 0
+        modelIsSaved = -1
+    End Enum
+
+    ' Numbered like GraphDataForm.formusageEnum, whose values match the graph type numbers.
+    Public Enum GraphTypeEnum
+        PumpVsSystemCurve = 0
+        TransientPipe = 2
+        TransientJct = 3
+        Profile = 4
+        TransientXTS = 7
+        SlurrySystemCurve = 8
+        Forces = 9
+    End Enum
+
+    ' ComplexityLevel values (GlobalMod.ComplexityLevel is an Integer).
+    Public Enum EnumComplexity
+        Standard = 0
+    End Enum
+#End Region
+
 End Module

@@ -42,7 +42,7 @@ Partial Module IOFILES
                         Invalid_Locations = Invalid_Locations & vbCrLf & .BackupLocations(I)
                     End If
 
-                    SwapStrings(.BackupLocations(.NumBackupLocations), .BackupLocations(I))
+                    Swap(.BackupLocations(.NumBackupLocations), .BackupLocations(I))
                     .NumBackupLocations = .NumBackupLocations - 1
 
                     ' The array is erased rather than shrunk to zero because ReDim to an upper

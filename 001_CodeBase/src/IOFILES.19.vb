@@ -288,7 +288,7 @@ Catch ex As Exception
   End If
   ErrMessage = "Error updating initialization file general preferences. User updates not made. " & _
               "Error #" & ToSTR(Err.Number) & ": " & Err.Description
-  MsgBox(ErrMessage, MsgBoxStyle.Information, RENVEVIAAppName)
+  MsgBox(ErrMessage, MsgBoxStyle.Information, AFTAppName)
   FileClose(INIFile)
   FileClose(INIINPUT)
   ' The temporary file is removed so a failed run leaves no partial copy behind.

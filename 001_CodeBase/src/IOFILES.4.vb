@@ -58,11 +58,11 @@ ErrHandler:
         If Not EOF(FileNum) Then
             'Report on the error and use default values
             ErrMsg = "Error reading " & INI_FileName & " custom advanced solution control parameters. "
-            ErrMsg = ErrMsg & RENVEVIAAppName & " default advanced solution control parameters were used."
+            ErrMsg = ErrMsg & AFTAppName & " default advanced solution control parameters were used."
             If Len(ErrLocation) > 0 Then
                 ErrMsg = ErrMsg & vbNewLine & ErrLocation
             End If
-            MsgBox(ErrMsg, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+            MsgBox(ErrMsg, MsgBoxStyle.Exclamation, AFTAppName)
             LoadSolutionCtrlPrefDefaults(LocalUDT)
         End If
         FileClose(FileNum)
@@ -192,11 +192,11 @@ ErrHandler:
         If Not EOF(FileNum) Then
             'Report on the error and use default values
             ErrMsg = "Error reading " & INI_FileName & " custom advanced solution control parameters. "
-            ErrMsg = ErrMsg & RENVEVIAAppName & " default advanced solution control parameters were used."
+            ErrMsg = ErrMsg & AFTAppName & " default advanced solution control parameters were used."
             If Len(ErrLocation) > 0 Then
                 ErrMsg = ErrMsg & vbNewLine & ErrLocation
             End If
-            MsgBox(ErrMsg, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+            MsgBox(ErrMsg, MsgBoxStyle.Exclamation, AFTAppName)
 
         End If
         FileClose(FileNum)
@@ -234,9 +234,9 @@ ErrHandler:
         Dim RecLoc As String
         Dim TempFileName As String
         Dim sData As String
-        Dim PathType As pathtypeEnum
+        Dim PathType As CPathObj.pathtypeEnum
 
-        PathType = pathtypeEnum.pathtypeINIFile
+        PathType = CPathObj.pathtypeEnum.pathtypeINIFile
         TempFileName = GetTempFileName(PathType)
         RecLoc = "[GSC Preferences]"
         OutFileNum = FreeFile()
@@ -297,7 +297,7 @@ ErrHandler:
         Kill(TempFileName)
 
         ' Make sure first backup copy of IO file occurs
-        PathType = pathtypeEnum.pathtypeINIFile
+        PathType = CPathObj.pathtypeEnum.pathtypeINIFile
         ' The backup is taken after the rewrite, so it holds the new preferences.
         BackupFile(PathType)
         Exit Sub
@@ -306,7 +306,7 @@ ErrHandler:
         If Err.Number = 53 Then FileOpen(InFileNum, INI_FileName, OpenMode.Output) : FileClose(InFileNum) : Resume
         Cursor.Current = Cursors.Default
         sData = "Error updating initialization file GSC preferences. User updates not made. Error #" & ToSTR(Err.Number) & ": " & Err.Description
-        MsgBox(sData, MsgBoxStyle.Information, RENVEVIAAppName)
+        MsgBox(sData, MsgBoxStyle.Information, AFTAppName)
         FileClose(OutFileNum)
         FileClose(InFileNum)
         If FileExists(TempFileName) = True Then Kill(TempFileName)
@@ -373,11 +373,11 @@ ErrHandler:
         If Not EOF(FileNum) Then
             'Report on the error and use default values
             ErrMsg = "Error reading " & INI_FileName & " custom GSC preferences. "
-            ErrMsg = ErrMsg & RENVEVIAAppName & " default GSC preferences were used."
+            ErrMsg = ErrMsg & AFTAppName & " default GSC preferences were used."
             If Len(ErrLocation) > 0 Then
                 ErrMsg = ErrMsg & vbNewLine & ErrLocation
             End If
-            MsgBox(ErrMsg, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+            MsgBox(ErrMsg, MsgBoxStyle.Exclamation, AFTAppName)
             LoadOptControlDefaults(GSCData, True, False, True)
         End If
         FileClose(FileNum)

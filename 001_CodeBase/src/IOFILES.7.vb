@@ -122,7 +122,7 @@ Partial Module IOFILES
 						Else
 							Msg = CurDB.Description & " - is not an available database."
 							Msg = Msg & " Could not connect to database."
-							If (ToUpperRENVEVIA(ProjectName) = "UNTITLED") Then
+							If (ToUpperAFT(ProjectName) = "UNTITLED") Then
 								Msg = Msg & vbCrLf & vbCrLf
 								Msg = Msg & "To eliminate this warning message"
 								Msg = Msg & " set a new User Default on the Available Databases Tab in Database Manager window."
@@ -153,7 +153,7 @@ Partial Module IOFILES
 							Msg = Msg & vbCrLf & vbCrLf & CurDB.Description & " cost database does not have an available engineering database."
 							Msg = Msg & vbCrLf & "It was looking for the following database description."
 							Msg = Msg & vbCrLf & Space(10) & DatabaseObj(NumDatabases).DBParentDesc
-							If (ToUpperRENVEVIA(ProjectName) = "UNTITLED") Then
+							If (ToUpperAFT(ProjectName) = "UNTITLED") Then
 								Msg = Msg & vbCrLf & vbCrLf
 								Msg = Msg & "To eliminate this warning message"
 								Msg = Msg & " set a new User Default on the Available Databases Tab in Database Manager window."
@@ -184,14 +184,14 @@ Partial Module IOFILES
 				.LBL_Header.Text = "The following databases have been added:"
 				' A help topic already set on the form is kept.
 				If .HelpTopic = 0 Then .HelpTopic = 511
-				If .LST_Info.Items.Count > 0 Then .LST_Info.RENVEVIAListAdd(" ")
+				If .LST_Info.Items.Count > 0 Then .LST_Info.AFTListAdd(" ")
 				.LST_Info.BindStart()
-				.LST_Info.RENVEVIAListAdd("These databases were not found in your available database list and were added.")
-				.LST_Info.RENVEVIAListAdd("Choose Database Manager from the Database menu to add, remove or modify ")
-				.LST_Info.RENVEVIAListAdd("available or connected databases.")
-				.LST_Info.RENVEVIAListAdd(" ")
+				.LST_Info.AFTListAdd("These databases were not found in your available database list and were added.")
+				.LST_Info.AFTListAdd("Choose Database Manager from the Database menu to add, remove or modify ")
+				.LST_Info.AFTListAdd("available or connected databases.")
+				.LST_Info.AFTListAdd(" ")
 				For j = 1 To NumDBToAdd
-					.LST_Info.RENVEVIAListAdd(pDescriptions(j) & " (" & pFileNames(j) & ")")
+					.LST_Info.AFTListAdd(pDescriptions(j) & " (" & pFileNames(j) & ")")
 				Next
 				.LST_Info.BindEnd()
 				.ShowData(0, 0, True)
@@ -235,7 +235,7 @@ Partial Module IOFILES
 		For I = 1 To 29
 			With ToolboxData(I)
 
-				If .RENVEVIAPosition Then
+				If .AFTPosition Then
 					.Position = -999
 				Else
 					.Position = 0
@@ -412,7 +412,7 @@ Partial Module IOFILES
 			' to the used list, the rest to the not-used list, e.g. with ToolsUsed = 10 a missing
 			' default tool gets Position 11.
 			If ToolboxData(T).Position <= -990 Then
-				If ToolboxData(T).RENVEVIAPosition > 0 Then
+				If ToolboxData(T).AFTPosition > 0 Then
 					ToolsUsed = ToolsUsed + 1
 					ToolboxData(T).Position = ToolsUsed
 				Else
@@ -428,7 +428,7 @@ Partial Module IOFILES
 ' ErrLocation reports the failure to the caller.
 ErrHandler:
 		System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
-		MsgBox("There was an error reading the Toolbox Preferences", MsgBoxStyle.Exclamation, RENVEVIAAppName)
+		MsgBox("There was an error reading the Toolbox Preferences", MsgBoxStyle.Exclamation, AFTAppName)
 		LoadToolboxPrefDefaults(Color.Empty)
 		ErrLocation = "Reading Toolbox Preferences"
 	End Sub

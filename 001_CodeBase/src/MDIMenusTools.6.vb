@@ -314,7 +314,7 @@ Partial Public Class MDIMenusTools
         MDIStatusBarStyle = CType(5, C1.Win.C1Ribbon.VisualStyle)
         WorkspaceToolBarStyle = AFTToolstripVisualStyle.Office2010Silver
         GridStyle = CType(6, C1.Win.C1FlexGrid.VisualStyle)
-        ScenarioPanelDock = CType(10, AFTDock.Docking.DockState)
+        ScenarioPanelDock = CType(10, RENVEVIADock.Docking.DockState)
     End Sub
 
 #End Region

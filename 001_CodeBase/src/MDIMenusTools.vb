@@ -240,7 +240,7 @@ Partial Public Class MDIMenusTools
     Private SaveMDIStatusBarStyle As C1.Win.C1Ribbon.VisualStyle
     Private SaveWorkspaceToolBarStyle As AFTToolstripVisualStyle
     Private SaveGridStyle As C1.Win.C1FlexGrid.VisualStyle
-    Private SaveScenarioPanelDock As AFTDock.Docking.DockState
+    Private SaveScenarioPanelDock As RENVEVIADock.Docking.DockState
     ''' <summary>
     ''' Header and fixed-cell colors for output and model data exist only in the saved set.
     ''' </summary>

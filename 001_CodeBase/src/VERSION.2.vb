@@ -32,7 +32,7 @@ Module VERSION
         HideDemoMenus()
     End Sub
     ''' <summary>
-    ''' VersionType selects 0 to 8; any other value returns an empty string. RENVEVIAAppName, AppName
+    ''' VersionType selects 0 to 8; any other value returns an empty string. AFTAppName, AppName
     ''' and AppNameVer are read from the globals, so SetVersionInfo must run first.
     ''' </summary>
     Public Function GetAppVersionString(ByRef VersionType As Integer) As String
@@ -64,14 +64,14 @@ Module VERSION
                 ' The last 7 characters are dropped here, which is the length of the " Viewer"
                 ' suffix that SetVersionInfo appends. A name shorter than 7 characters makes Left
                 ' throw.
-                VersionString = Trim(Left(GlobalMod.RENVEVIAAppName, Len(GlobalMod.RENVEVIAAppName) - 7)) & " " & AppVersion
+                VersionString = Trim(Left(GlobalMod.AFTAppName, Len(GlobalMod.AFTAppName) - 7)) & " " & AppVersion
             Else
                 If GlobalMod.DemoType = 0 Then
-                    VersionString = GlobalMod.RENVEVIAAppName & " " & AppVersion
+                    VersionString = GlobalMod.AFTAppName & " " & AppVersion
                 Else
                     ' When DemoType is not 0, the last 5 characters of the app name are dropped.
                     ' Names shorter than 5 characters make Left throw.
-                    VersionString = Left(GlobalMod.RENVEVIAAppName, Len(GlobalMod.RENVEVIAAppName) - 5) & " " & AppVersion
+                    VersionString = Left(GlobalMod.AFTAppName, Len(GlobalMod.AFTAppName) - 5) & " " & AppVersion
                 End If
             End If
             If Len(MaxPipesString) > 0 Then
@@ -208,8 +208,8 @@ Module VERSION
         AppNameVer = "Arrow 6"
         AppVersion = "06060218"
         ' This must follow the AppName assignments because it is built from them.
-        RENVEVIAAppName = "RENVEVIA " & AppName & VersionSuffix
-        RENVEVIAAppNameVer = "RENVEVIA " & AppNameVer & VersionSuffix
+        AFTAppName = "RENVEVIA " & AppName & VersionSuffix
+        AFTAppNameVer = "RENVEVIA " & AppNameVer & VersionSuffix
 
 
         DemoType = 0

@@ -297,7 +297,7 @@ Module Browser
     ''' A wParam of 1 tells the dialog that lParam is a path string, while 0 means a numeric item
     ''' ID, so a start path made only of digits is sent as a number.
     ''' </summary>
-    Private Function SetSelection(ByVal hWnd As Long, ByVal varSel) As Long
+    Private Function SetSelection(ByVal hWnd As Long, ByVal varSel As Object) As Long
         If IsNumeric(varSel) Then
             SendMessage(hWnd, BFFM_SETSELECTION, 0, CLng(varSel))
         Else

@@ -9,6 +9,14 @@ Public Class CCPMixture
     Public Const EventsId As String = "e7ee2dc8-7955-407c-bfdf-fb30b01654c4"
     Public Const ClassId As String = "e293be2c-30f7-4e45-ae71-676531f74a0f"
 
+    ''' <summary>
+    ''' Basis of the mixture fractions; the values are DB_FLUID_FRACTION_MASS and _MOLE.
+    ''' </summary>
+    Public Enum CPMixtureBasisEnum
+        CPMixtureBasisMass = 1
+        CPMixtureBasisMole = 2
+    End Enum
+
     'Properties:
     Private mFluidName As String
     Private mFluidNameAlias As String

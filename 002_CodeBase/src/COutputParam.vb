@@ -14,6 +14,48 @@ Imports VB = Microsoft.VisualBasic
     Public Const EventsId As String = "A4461F04-C81D-409F-A64D-720E67ACDD5C"
     Public Const ClassId As String = "4BC6885C-0651-44BF-83B1-6638FB62DFDC"
 
+    ''' <summary>
+    ''' Output parameter IDs. Each is the GlobalMod.propertyEnum value of the same property, so
+    ''' PropOutputParams can be indexed by either; 24 and 25, unused there, are the two VR entries.
+    ''' </summary>
+    Public Enum OutputParams
+        PRESSURE = 1
+        TEMPERATURE = 2
+        ENTHALPY = 3
+        DENSITY = 4
+        SPECIFIC_VOLUME = 5
+        ENTROPY = 6
+        INTERNAL_ENERGY = 7
+        QUALITY = 8
+        SATURATED_LIQ = 9
+        SATURATED_VAP = 10
+        PHASE = 11
+        THERMAL_CONDUCTIVITY = 12
+        VISCOSITY = 13
+        HEAT_CAPACITY = 14
+        SPECIFIC_HEAT_CV = 15
+        SPEED_OF_SOUND = 16
+        ISENTROPIC_EXP_COEF = 17
+        PRANDTL_NUMBER = 18
+        COMPRESSIBILITY_FACTOR = 19
+        KINEMATIC_VISCOSITY = 20
+        BULK_MODULUS_ELASTICITY = 21
+        SATURATION_TEMP = 22
+        SATURATION_PRESSURE = 23
+        VR_FILENAME = 24
+        VR_TREENAME = 25
+        TEMPSUPER = 26
+        SURFACE_TENSION = 27
+        VOLUME_EXPANSIVITY = 28
+        MOLECULAR_WEIGHT = 29
+        CRITICAL_PRESSURE = 30
+        CRITICAL_TEMP = 31
+    End Enum
+
+    Public Enum ObjectTypes
+        OBJTYPE_SINGLEPHASE = 1
+    End Enum
+
     Private mID As Integer
     Private mObjType As Integer
     Private mAppDefault As Integer

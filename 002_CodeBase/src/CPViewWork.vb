@@ -2181,4 +2181,556 @@ Module CPViewWork
 
   End Sub
 
+  ' Copied from CreateMixtureForm.EditMode when that form closes with OK.
+  Friend Editing As Boolean
+
+  Private Sub CalculateOutput_CheckLicense()
+    Dim dummy As String = ""
+    Dim LicMode As Integer = 1
+    Dim isOK As Boolean = True
+    Dim isVerifyOK As Boolean = True
+
+    ' Check the application's own protection before any calculation. With isOK True a failed
+    ' check ends the program inside CheckAppProtection.
+    CopyControl.CheckAppProtection(LicMode, dummy, isOK, isVerifyOK)
+
+  End Sub
+
+#Region "Input controls"
+
+  ''' <summary>
+  ''' True when the two input properties can be given together. The pairs are the ones
+  ''' CalculateFluidNonLDB passes to the engine.
+  ''' </summary>
+  Private Function IsInputPairValid(ByVal PropType As propertyEnum, ByVal OtherType As propertyEnum) As Boolean
+    Select Case PropType
+      Case propertyEnum.propertyPressure, propertyEnum.propertyTemperature
+        Return OtherType <> PropType
+      Case propertyEnum.propertySaturatedLiquid, propertyEnum.propertySaturatedVapor
+        Return OtherType >= propertyEnum.propertyPressure And OtherType <= propertyEnum.propertyInternalEnergy
+      Case propertyEnum.propertyQuality
+        Return OtherType = propertyEnum.propertyPressure Or OtherType = propertyEnum.propertyTemperature
+      Case Else
+        ' Enthalpy, density, specific volume, entropy and internal energy
+        Return OtherType = propertyEnum.propertyPressure Or OtherType = propertyEnum.propertyTemperature Or _
+               OtherType = propertyEnum.propertySaturatedLiquid Or OtherType = propertyEnum.propertySaturatedVapor
+    End Select
+  End Function
+
+  ''' <summary>
+  ''' Loads the input property list of row PropertyNumber (1 or 2) with the properties that can be
+  ''' paired with the one chosen in the other row. The current choice is kept when it is still in
+  ''' the list and SelectFirst is False; otherwise the first property is chosen.
+  ''' </summary>
+  Friend Sub LoadInputStateSelections(ByVal PropertyNumber As Integer, ByVal SelectFirst As Boolean)
+    Dim ThisCombo As AFTComboBox
+    Dim OtherCombo As AFTComboBox
+    Dim CurrentType As Integer
+    Dim OtherType As Integer
+    Dim PropType As Integer
+
+    With MainForm
+      If PropertyNumber = 1 Then
+        ThisCombo = .CMB_Property1
+        OtherCombo = .CMB_Property2
+      Else
+        ThisCombo = .CMB_Property2
+        OtherCombo = .CMB_Property1
+      End If
+    End With
+
+    CurrentType = ThisCombo.AFTListSelectedValue
+    OtherType = OtherCombo.AFTListSelectedValue
+
+    ThisCombo.BindStart()
+    For PropType = propertyEnum.propertyPressure To propertyEnum.propertyInputMax
+      ' An empty other list (-1) allows every property.
+      If OtherType < 0 OrElse IsInputPairValid(PropType, OtherType) Then
+        ThisCombo.AFTListAdd(PropOutputParams(PropType).OutputCtrlName, PropType)
+      End If
+    Next PropType
+    ThisCombo.BindEnd()
+
+    If SelectFirst OrElse ThisCombo.AFTListGetIndex(CurrentType) < 0 Then
+      If ThisCombo.Items.Count > 0 Then ThisCombo.SelectedIndex = 0
+    Else
+      ThisCombo.AFTListSetSelectedItem(CurrentType)
+    End If
+
+  End Sub
+
+  ''' <summary>
+  ''' Loads UnitsCombo with the units of the property chosen in PropertyCombo and selects the
+  ''' preferred unit. A property without units leaves the list empty.
+  ''' </summary>
+  Friend Sub LoadStateUnits(ByVal PropertyCombo As AFTComboBox, ByVal UnitsCombo As AFTComboBox)
+    Dim PropType As Integer
+
+    PropType = PropertyCombo.AFTListSelectedValue
+    If PropType < 0 OrElse PropOutputParams(PropType).UsesUnits = False Then
+      UnitsCombo.BindStart()
+      UnitsCombo.BindEnd()
+      UnitsCombo.Enabled = False
+      Exit Sub
+    End If
+
+    LoadUnitsInControl(UnitsCombo, PropOutputParams(PropType).UnitType)
+    UnitsCombo.Enabled = True
+
+  End Sub
+
+  ''' <summary>
+  ''' Clears the input values. With ResetSelections both property lists are loaded with every
+  ''' input property, so that a project file can choose any pair.
+  ''' </summary>
+  Friend Sub ClearInputProps(ByVal ResetSelections As Boolean)
+    Dim PropType As Integer
+
+    With MainForm
+      .Loading = True
+      .TXT_Property1Value1.Clear()
+      .TXT_Property1Value2.Clear()
+      .TXT_Property1Inc.Clear()
+      .TXT_Property2Value1.Clear()
+      .TXT_Property2Value2.Clear()
+      .TXT_Property2Inc.Clear()
+
+      If ResetSelections Then
+        .CMB_Property1.BindStart()
+        .CMB_Property2.BindStart()
+        For PropType = propertyEnum.propertyPressure To propertyEnum.propertyInputMax
+          .CMB_Property1.AFTListAdd(PropOutputParams(PropType).OutputCtrlName, PropType)
+          .CMB_Property2.AFTListAdd(PropOutputParams(PropType).OutputCtrlName, PropType)
+        Next PropType
+        .CMB_Property1.BindEnd()
+        .CMB_Property2.BindEnd()
+      End If
+      .Loading = False
+    End With
+
+    ClearOutput()
+
+  End Sub
+
+  ''' <summary>
+  ''' Shows the value boxes that the input mode and the chosen properties need. Saturated liquid
+  ''' and vapor take no value. An LDB fluid takes property 1 only, and its range is on property 1.
+  ''' </summary>
+  Friend Sub SetInputControls()
+    Dim Mode As inputmodeEnum
+    Dim UseProperty2 As Boolean
+    Dim Prop1HasValue As Boolean
+    Dim Prop2HasValue As Boolean
+    Dim RangeOnProperty1 As Boolean
+
+    With MainForm
+      Mode = .InputMode
+      UseProperty2 = Not IsLDBFluid()
+      RangeOnProperty1 = (Mode = inputmodeEnum.inputmode2ndRange) And Not UseProperty2
+
+      Prop1HasValue = .Property1Type <> propertyEnum.propertySaturatedLiquid And .Property1Type <> propertyEnum.propertySaturatedVapor
+      Prop2HasValue = .Property2Type <> propertyEnum.propertySaturatedLiquid And .Property2Type <> propertyEnum.propertySaturatedVapor
+
+      Select Case Mode
+        Case inputmodeEnum.inputmodeSingle
+          .LBL_Value1.Text = "Value"
+        Case inputmodeEnum.inputmodeTwoPoints
+          .LBL_Value1.Text = "Point 1"
+          .LBL_Value2.Text = "Point 2"
+        Case inputmodeEnum.inputmode2ndRange
+          .LBL_Value1.Text = "Start"
+          .LBL_Value2.Text = "End"
+      End Select
+      .LBL_Value2.Visible = Mode <> inputmodeEnum.inputmodeSingle
+      .LBL_Increment.Visible = Mode = inputmodeEnum.inputmode2ndRange
+
+      .TXT_Property1Value1.Visible = Prop1HasValue
+      .TXT_Property1Value2.Visible = Prop1HasValue And (Mode = inputmodeEnum.inputmodeTwoPoints Or RangeOnProperty1)
+      .TXT_Property1Inc.Visible = Prop1HasValue And RangeOnProperty1
+      .CMB_Property1Units.Visible = Prop1HasValue
+
+      .CMB_Property2.Visible = UseProperty2
+      .TXT_Property2Value1.Visible = UseProperty2 And Prop2HasValue
+      .TXT_Property2Value2.Visible = UseProperty2 And Prop2HasValue And Mode <> inputmodeEnum.inputmodeSingle
+      .TXT_Property2Inc.Visible = UseProperty2 And Prop2HasValue And Mode = inputmodeEnum.inputmode2ndRange
+      .CMB_Property2Units.Visible = UseProperty2 And Prop2HasValue
+    End With
+
+    CheckCalcButtonEnabled()
+
+  End Sub
+
+  ''' <summary>
+  ''' Calculate is enabled when there is a fluid and every shown value box holds a number.
+  ''' </summary>
+  Friend Function CheckCalcButtonEnabled() As Boolean
+    Dim CalcEnabled As Boolean
+    Dim ValueBox As TextBox
+
+    With MainForm
+      CalcEnabled = .FluidType <> Fluid.FluidTypes.None
+      For Each ValueBox In New TextBox() {.TXT_Property1Value1, .TXT_Property1Value2, .TXT_Property1Inc, _
+                                          .TXT_Property2Value1, .TXT_Property2Value2, .TXT_Property2Inc}
+        If ValueBox.Visible AndAlso Not IsNumeric(StripThousandSep(Trim(ValueBox.Text))) Then CalcEnabled = False
+      Next
+
+      .BTN_Calculate.Enabled = CalcEnabled
+      .MNU_Tools_Calculate.Enabled = CalcEnabled
+      .TSB_Calculate.Enabled = CalcEnabled
+    End With
+
+    Return CalcEnabled
+
+  End Function
+
+  Friend Sub SetWindowCaption()
+    MainForm.Text = AFTAppNameVer & " - [" & ProjectName & "]"
+  End Sub
+
+  ''' <summary>
+  ''' Starts an empty, untitled project: no fluid, no input values and no output.
+  ''' </summary>
+  Friend Sub NewProject()
+
+    RemoveFluid()
+
+    With MainForm
+      .TXT_Alias.Clear()
+      .TXT_Alias.Tag = Nothing
+      .TXT_Alias.Enabled = False
+      .LBL_Alias.Enabled = False
+      .BTN_SetAlias.Enabled = False
+      .BTN_ResetAlias.Enabled = False
+    End With
+
+    ClearInputProps(False)
+
+    ProjectName = "Untitled"
+    ProjectPathName = "Untitled"
+    OutputFilePathName = ""
+    ModelSavedFlag = True
+
+    SetWindowCaption()
+    SetInputControls()
+
+  End Sub
+
+  ''' <summary>
+  ''' Offers to save an unsaved project. Returns True when the user cancels the action that asked.
+  ''' </summary>
+  Friend Function CancelAction(ByVal ShowMessage As Boolean) As Boolean
+    Dim Response As MsgBoxResult
+    Dim CancelOp As Boolean
+
+    If ModelSavedFlag OrElse Not ShowMessage Then Return False
+
+    Response = MsgBox("Do you want to save the changes to " & ProjectName & "?", _
+                      MsgBoxStyle.YesNoCancel Or MsgBoxStyle.Question, AFTAppName)
+    Select Case Response
+      Case MsgBoxResult.Yes
+        CancelOp = False
+        SaveProjectDialog(CancelOp)
+        Return CancelOp
+      Case MsgBoxResult.No
+        Return False
+      Case Else
+        Return True
+    End Select
+
+  End Function
+
+#End Region
+
+#Region "Range"
+
+  ''' <summary>
+  ''' The property that a range calculation steps, or -1 when the input mode is not a range.
+  ''' </summary>
+  Friend Function GetPropertyTypeForRange() As propertyEnum
+    With MainForm
+      If .InputMode <> inputmodeEnum.inputmode2ndRange Then Return -1
+      If IsLDBFluid() Then Return .Property1Type
+      Return .Property2Type
+    End With
+  End Function
+
+  ''' <summary>
+  ''' Returns the input mode and the start, end and increment of the range, in the units shown.
+  ''' </summary>
+  Friend Sub GetRangeSettings(ByRef RangeType As Integer, ByRef StartValue As Double, ByRef EndValue As Double, ByRef Increment As Double)
+    With MainForm
+      RangeType = .InputMode
+      If IsLDBFluid() Then
+        StartValue = .Property1Value1
+        EndValue = .Property1Value2
+        Increment = .Property1Increment
+      Else
+        StartValue = .Property2Value1
+        EndValue = .Property2Value2
+        Increment = .Property2Increment
+      End If
+    End With
+  End Sub
+
+  ''' <summary>
+  ''' Number of points in the range, the start and the end included. For example 100 to 150 by 25
+  ''' gives 3.
+  ''' </summary>
+  Friend Function NumRangeCalcs() As Integer
+    Dim RangeType As Integer
+    Dim StartValue As Double
+    Dim EndValue As Double
+    Dim Increment As Double
+
+    GetRangeSettings(RangeType, StartValue, EndValue, Increment)
+    If Increment = 0 Then Return 1
+    ' The small allowance keeps an end that is reached exactly from being lost to round-off.
+    Return CInt(Int((EndValue - StartValue) / Increment + 0.000001)) + 1
+
+  End Function
+
+  ''' <summary>
+  ''' True when the range reaches its end from its start; otherwise the user is told why not.
+  ''' </summary>
+  Friend Function RangeCheck() As Boolean
+    Dim RangeType As Integer
+    Dim StartValue As Double
+    Dim EndValue As Double
+    Dim Increment As Double
+    Dim Msg As String = ""
+
+    GetRangeSettings(RangeType, StartValue, EndValue, Increment)
+
+    If Increment = 0 Then
+      Msg = "The range increment must not be zero."
+    ElseIf (EndValue - StartValue) / Increment < 0 Then
+      Msg = "The range increment must step from the start value toward the end value."
+    End If
+
+    If Msg.Length > 0 Then
+      Cursor.Current = Cursors.Default
+      MsgBox(Msg, MsgBoxStyle.Exclamation, AFTAppName)
+      Return False
+    End If
+
+    Return True
+
+  End Function
+
+#End Region
+
+#Region "Output grid"
+
+  ''' <summary>
+  ''' Number of result points for the input mode. Two points have a third column for the change.
+  ''' </summary>
+  Private Function NumOutputPoints(ByVal InputMode As inputmodeEnum) As Integer
+    Select Case InputMode
+      Case inputmodeEnum.inputmodeTwoPoints
+        Return 3
+      Case inputmodeEnum.inputmode2ndRange
+        Return NumRangeCalcs()
+      Case Else
+        Return 1
+    End Select
+  End Function
+
+  ''' <summary>
+  ''' Sizes ResultsMatrix and the grid for the shown parameters and writes the header cells. Row
+  ''' and column 0 hold the headers; with column data each property is a row.
+  ''' </summary>
+  Friend Sub SetupGridHeaders(ByVal InputMode As inputmodeEnum)
+    Dim NumProps As Integer
+    Dim NumPoints As Integer
+    Dim flipInputMode As Integer
+    Dim RowColPos As rowcolEnum
+    Dim PropIndex As Integer
+    Dim PointNum As Integer
+    Dim HeaderText As String
+    Dim HeaderStyle As DataGridViewCellStyle
+
+    NumProps = UBound(OutputData.ShownParameters)
+    NumPoints = NumOutputPoints(InputMode)
+    If InputMode = inputmodeEnum.inputmodeSingle Then flipInputMode = 0 Else flipInputMode = 1
+    RowColPos = OutputData.RowColOrder(flipInputMode)
+
+    If RowColPos = rowcolEnum.rowcolColData Then
+      ReDim ResultsMatrix(NumProps, NumPoints)
+    Else
+      ReDim ResultsMatrix(NumPoints, NumProps)
+    End If
+
+    With MainForm.GRD_Output
+      .Rows.Clear()
+      .Columns.Clear()
+      If RowColPos = rowcolEnum.rowcolColData Then
+        .ColumnCount = NumPoints + 1
+        .RowCount = NumProps + 1
+      Else
+        .ColumnCount = NumProps + 1
+        .RowCount = NumPoints + 1
+      End If
+
+      .DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+      .DefaultCellStyle.WrapMode = DataGridViewTriState.True
+      HeaderStyle = New DataGridViewCellStyle(.DefaultCellStyle)
+      HeaderStyle.BackColor = SystemColors.Control
+      HeaderStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
+      .Rows(0).DefaultCellStyle = HeaderStyle
+      .Columns(0).DefaultCellStyle = HeaderStyle
+
+      For PropIndex = 1 To NumProps
+        With OutputData.ShownParameters(PropIndex)
+          HeaderText = BuildGridHeader(.PropertyIndex, OutputData.ShortNames(flipInputMode), OutputData.WrapHeaders(flipInputMode), _
+                                       PropOutputParams(.PropertyIndex).UsesUnits, .Units)
+        End With
+        If RowColPos = rowcolEnum.rowcolColData Then
+          MainForm.GRD_Output(0, PropIndex).Value = HeaderText
+        Else
+          MainForm.GRD_Output(PropIndex, 0).Value = HeaderText
+        End If
+      Next PropIndex
+
+      For PointNum = 1 To NumPoints
+        If InputMode = inputmodeEnum.inputmodeTwoPoints And PointNum = 3 Then
+          HeaderText = "Change"
+        ElseIf InputMode = inputmodeEnum.inputmodeSingle Then
+          HeaderText = "Value"
+        Else
+          HeaderText = "Point " & CStr(PointNum)
+        End If
+        If RowColPos = rowcolEnum.rowcolColData Then
+          MainForm.GRD_Output(PointNum, 0).Value = HeaderText
+        Else
+          MainForm.GRD_Output(0, PointNum).Value = HeaderText
+        End If
+      Next PointNum
+    End With
+
+  End Sub
+
+  ''' <summary>
+  ''' Text of a phase code from the engine's phase result.
+  ''' </summary>
+  Private Function PhaseText(ByVal PhaseCode As Double) As String
+    Select Case CInt(PhaseCode)
+      Case 0
+        Return "Saturated Liquid"
+      Case 1
+        Return "Saturated Vapor"
+      Case 2
+        Return "Two-Phase"
+      Case 3
+        Return "Liquid"
+      Case 4
+        Return "Vapor"
+      Case 5
+        Return "Liquid (P > Pc)"
+      Case 6
+        Return "Gas (T > Tc)"
+      Case -3
+        Return "Supercritical"
+      Case Else
+        Return "N/A"
+    End Select
+  End Function
+
+  ''' <summary>
+  ''' Writes ResultsMatrix into the grid. Each property's values share one number format, chosen
+  ''' from their largest and smallest magnitudes. Special result flags show as "N/A".
+  ''' </summary>
+  Friend Sub LoadOutputGrid(ByVal InputMode As inputmodeEnum)
+    Dim NumProps As Integer
+    Dim NumPoints As Integer
+    Dim flipInputMode As Integer
+    Dim RowColPos As rowcolEnum
+    Dim PropIndex As Integer
+    Dim PointNum As Integer
+    Dim Values() As Double
+    Dim MaxValue As Double
+    Dim MinValue As Double
+    Dim NumFormat As String
+    Dim CellText As String
+
+    NumProps = UBound(OutputData.ShownParameters)
+    NumPoints = NumOutputPoints(InputMode)
+    If InputMode = inputmodeEnum.inputmodeSingle Then flipInputMode = 0 Else flipInputMode = 1
+    RowColPos = OutputData.RowColOrder(flipInputMode)
+
+    ReDim Values(NumPoints)
+    For PropIndex = 1 To NumProps
+      For PointNum = 1 To NumPoints
+        If RowColPos = rowcolEnum.rowcolColData Then
+          Values(PointNum) = ResultsMatrix(PropIndex, PointNum)
+        Else
+          Values(PointNum) = ResultsMatrix(PointNum, PropIndex)
+        End If
+      Next PointNum
+
+      Find_MaxMin_AbsoluteValues_In_Array(Values, 1, NumPoints, MaxValue, MinValue)
+      NumFormat = CompData.GenerateNumberFormat(MinValue, MaxValue, OutputData.Digits)
+
+      For PointNum = 1 To NumPoints
+        If Values(PointNum) < GetSpecialOutputFlags(0, False) Then
+          CellText = "N/A"
+        ElseIf PropOutputParams(OutputData.ShownParameters(PropIndex).PropertyIndex).TextOnlyOutput Then
+          CellText = PhaseText(Values(PointNum))
+        Else
+          CellText = String.Format(NumFormat, Values(PointNum))
+        End If
+        If RowColPos = rowcolEnum.rowcolColData Then
+          MainForm.GRD_Output(PointNum, PropIndex).Value = CellText
+        Else
+          MainForm.GRD_Output(PropIndex, PointNum).Value = CellText
+        End If
+      Next PointNum
+    Next PropIndex
+
+  End Sub
+
+  Friend Sub SizeOutputGrid()
+    With MainForm.GRD_Output
+      .AutoResizeColumns(DataGridViewAutoSizeColumnsMode.AllCells)
+      .AutoResizeRows(DataGridViewAutoSizeRowsMode.AllCells)
+      .ClearSelection()
+    End With
+  End Sub
+
+  Friend Sub ClearOutput()
+    With MainForm
+      .GRD_Output.Rows.Clear()
+      .GRD_Output.Columns.Clear()
+      .LBL_DemoInfo.Visible = False
+    End With
+    SetToolsEnabled(False)
+    SetGraphToolsEnabled(False)
+  End Sub
+
+  ''' <summary>
+  ''' Turns on or off the tools that work on the results: print, export and save output.
+  ''' </summary>
+  Friend Sub SetToolsEnabled(ByVal ToolsEnabled As Boolean)
+    With MainForm
+      .MNU_File_PrintContent.Enabled = ToolsEnabled
+      .MNU_File_ExportOutput.Enabled = ToolsEnabled
+      .MNU_File_SaveOutput.Enabled = ToolsEnabled
+      .MNU_File_SaveOutputAs.Enabled = ToolsEnabled
+      .TSB_PrintContent.Enabled = ToolsEnabled
+      .TSB_SaveOutput.Enabled = ToolsEnabled
+      .TSB_SaveOutputAs.Enabled = ToolsEnabled
+    End With
+  End Sub
+
+  ''' <summary>
+  ''' The graph takes its data from a range calculation only.
+  ''' </summary>
+  Friend Sub SetGraphToolsEnabled(ByVal ToolsEnabled As Boolean)
+    With MainForm
+      .MNU_Tools_Graph.Enabled = ToolsEnabled
+      .TSB_Graph.Enabled = ToolsEnabled
+    End With
+  End Sub
+
+#End Region
+
 End Module

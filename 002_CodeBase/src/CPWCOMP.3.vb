@@ -589,7 +589,7 @@ ErrTrap:
         If TR = 1.0 And JPH = 2 Then TR = 1.01
 
         LMA = LMAS(1) + LMAS(2) / (LMAS(3) * TR ^ LMAS(4) + LMAS(5))
-        LMB = LMBS(1) / ((LMBS(2) - TR ^ LMBS(3)) ^ LMBS(4) + LMBS(5))
+        LMB = LMBS(1) / (LMBS(2) - TR ^ LMBS(3)) ^ LMBS(4) + LMBS(5)
         LMC = 0
         For I = 1 To 8
             LMC = LMC + LMCS(I) * TR ^ (I - 1)

@@ -374,7 +374,7 @@ ErrorHandler:
 
     End Sub
 
-    Friend Sub RENVEVIAInitialize(ByVal LocalIR As Integer, ByVal IsLDB As Boolean)
+    Friend Sub AFTInitialize(ByVal LocalIR As Integer, ByVal IsLDB As Boolean)
         IR = LocalIR
 
         'clear bulk properties
@@ -384,7 +384,7 @@ ErrorHandler:
         PMAX = 0
         PMIN = 0
         PC = 0
-        ' A quality of -1 lies outside 0..1. Until RENVEVIASetQuality supplies a real quality, the
+        ' A quality of -1 lies outside 0..1. Until AFTSetQuality supplies a real quality, the
         ' phase query decides by comparing P with PSat.
         Quality = -1
         If IsLDB Then
@@ -401,7 +401,7 @@ ErrorHandler:
 
     End Sub
 
-    Friend Function RENVEVIAGetPropertyResults(ByVal propertyType As Integer, Optional ByVal Phase As Integer = 0, Optional ByVal IsLDB As Boolean = False) As Single
+    Friend Function AFTGetPropertyResults(ByVal propertyType As Integer, Optional ByVal Phase As Integer = 0, Optional ByVal IsLDB As Boolean = False) As Single
         ' -999 is returned for any property code not listed below and for any Phase that an inner
         ' Select does not match.
         Dim answer As Single = -999
@@ -799,12 +799,12 @@ FoundAnswer:
     ''' The parameter x hides the module-level x that the error handlers read. Only Quality changes
     ''' here.
     ''' </summary>
-    Public Sub RENVEVIASetQuality(ByVal x As Single)
+    Public Sub AFTSetQuality(ByVal x As Single)
         Quality = x
     End Sub
 
 
-    Friend Sub RENVEVIAInitializeMixture()
+    Friend Sub AFTInitializeMixture()
         'Get Number of components/convert to IMAX
         If ITRAP = 1 Then On Error GoTo ErrorHandler
         Dim i As Integer
@@ -857,7 +857,7 @@ FoundAnswer:
         If IMXLIQ = 1 Then
             Call MixCalcTABSETUP()
             Call MixCalcLIQPROPCALC()
-            Call RENVEVIASyncMixtureProperty()
+            Call AFTSyncMixtureProperty()
         End If
 
         ' ZEROPOINT runs last, after every mixture step has set the module fields it reads.

@@ -143,6 +143,13 @@ ErrorTrap:
 
     End Property
 
+    ''' <summary>
+    ''' The default unit name for UnitSystem, as DefaultUnits gives it.
+    ''' </summary>
+    Friend Function ReturnDefaultUnits(ByVal UnitSystem As Integer) As String
+        Return DefaultUnits(UnitSystem)
+    End Function
+
     Friend Sub DeleteUnitType(ByVal UnitName As String)
         Dim i, j, UnitIndex As Integer
         If EXE_Mode Then On Error GoTo ErrorTrap

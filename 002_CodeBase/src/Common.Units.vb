@@ -200,7 +200,7 @@ Partial Module Units
         LoadUnitsInControl(Combo, 20)
     End Sub
 
-    Friend Sub Load_Percent_Units(ByVal Combo As RENVEVIAComboBox, Optional ByVal PercentOnly As Boolean = False)
+    Friend Sub Load_Percent_Units(ByVal Combo As AFTComboBox, Optional ByVal PercentOnly As Boolean = False)
         ' With PercentOnly, the list holds just "Percent", carrying its index in family 22, and it
         ' is selected.
         If Not PercentOnly Then
@@ -208,7 +208,7 @@ Partial Module Units
         Else
             With Combo
                 .BindStart()
-                .RENVEVIAListAdd("Percent", GetUnitIndex(22, "Percent"))
+                .AFTListAdd("Percent", GetUnitIndex(22, "Percent"))
                 .BindEnd()
                 .SelectedIndex = 0
             End With
@@ -379,22 +379,22 @@ Partial Module Units
             ' If a control matches both a custom and a plain list type, the first matching branch
             ' wins, so the custom types must stay ahead of ComboBox and ListBox. The custom
             ' controls store the unit index c1 with each name; the plain ones store only the name.
-            If TypeOf LocalList Is RENVEVIAListBox Then
-                Call CType(LocalList, RENVEVIAListBox).BindStart()
+            If TypeOf LocalList Is AFTListBox Then
+                Call CType(LocalList, AFTListBox).BindStart()
                 For c1 = 1 To LastUnit
                     If .UnitType(c1).Status = 1 Then
-                        Call CType(LocalList, RENVEVIAListBox).RENVEVIAListAdd(.UnitType(c1).Name, c1)
+                        Call CType(LocalList, AFTListBox).AFTListAdd(.UnitType(c1).Name, c1)
                     End If
                 Next c1
-                Call CType(LocalList, RENVEVIAListBox).BindEnd()
-            ElseIf TypeOf LocalList Is RENVEVIAComboBox Then
-                Call CType(LocalList, RENVEVIAComboBox).BindStart()
+                Call CType(LocalList, AFTListBox).BindEnd()
+            ElseIf TypeOf LocalList Is AFTComboBox Then
+                Call CType(LocalList, AFTComboBox).BindStart()
                 For c1 = 1 To LastUnit
                     If .UnitType(c1).Status = 1 Then
-                        Call CType(LocalList, RENVEVIAComboBox).RENVEVIAListAdd(.UnitType(c1).Name, c1)
+                        Call CType(LocalList, AFTComboBox).AFTListAdd(.UnitType(c1).Name, c1)
                     End If
                 Next c1
-                Call CType(LocalList, RENVEVIAComboBox).BindEnd()
+                Call CType(LocalList, AFTComboBox).BindEnd()
             ElseIf TypeOf LocalList Is ComboBox Then
                 CType(LocalList, ComboBox).Items.Clear()
                 For c1 = 1 To LastUnit
@@ -415,8 +415,8 @@ Partial Module Units
 
         ' The custom combo box only tries the preferred unit and never falls back to the unit
         ' system's primary unit.
-        If TypeOf LocalList Is RENVEVIAComboBox Then
-            CType(LocalList, RENVEVIAComboBox).RENVEVIAListSetSelectedItem(ParameterData.PreferredUnits(UnitType))
+        If TypeOf LocalList Is AFTComboBox Then
+            CType(LocalList, AFTComboBox).AFTListSetSelectedItem(ParameterData.PreferredUnits(UnitType))
             Exit Sub
         End If
 
@@ -519,7 +519,7 @@ Partial Module Units
             msg = msg + " conversion routine. Subsequent processing may be in error. Unknown units are:" + vbCrLf + vbCrLf
             msg = msg + Space(6) + Units
             Beep()
-            MsgBox(msg, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+            MsgBox(msg, MsgBoxStyle.Exclamation, AFTAppName)
             ' Unknown units are reported and a factor of 1 is returned, so the caller continues
             ' with unconverted values.
             Return 1.0#
@@ -551,7 +551,7 @@ Partial Module Units
             msg = msg + " conversion routine. Subsequent processing may be in error. Unknown units are:" + vbCrLf + vbCrLf
             msg = msg + Space(6) + Units
             Beep()
-            MsgBox(msg, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+            MsgBox(msg, MsgBoxStyle.Exclamation, AFTAppName)
             Return 1.0#
         End If
 
@@ -650,7 +650,7 @@ Partial Module Units
 
     End Sub
 
-    Friend Sub SelectAllUnits(ByVal List As RENVEVIACheckedListBox,
+    Friend Sub SelectAllUnits(ByVal List As AFTCheckedListBox,
      ByVal FamilyType As Integer)
 
         Dim CurUnit As Integer
@@ -659,12 +659,12 @@ Partial Module Units
         ' family's units in index order.
         For CurUnit = 1 To UnitFamily(FamilyType).NumUnits
             Call EnableUnits(FamilyType, CurUnit)
-            List.RENVEVIAListSetCheckedItem(CurUnit, True)
+            List.AFTListSetCheckedItem(CurUnit, True)
         Next CurUnit
 
     End Sub
 
-    Friend Sub SelectEnglishUnits(ByVal List As RENVEVIACheckedListBox,
+    Friend Sub SelectEnglishUnits(ByVal List As AFTCheckedListBox,
      ByVal FamilyType As Integer)
 
         Dim CurUnit As Integer
@@ -683,7 +683,7 @@ Partial Module Units
 
     End Sub
 
-    Friend Sub SelectMetricUnits(ByVal List As RENVEVIACheckedListBox,
+    Friend Sub SelectMetricUnits(ByVal List As AFTCheckedListBox,
      ByVal FamilyType As Integer)
 
         Dim CurUnit As Integer

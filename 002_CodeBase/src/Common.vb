@@ -65,33 +65,10 @@ Module Common
     ''' </summary>
     Friend mlngHMutex As Long                ' handle to mutex
 
-    Declare Function GetProfileString Lib "kernel32" _
-        Alias "GetProfileStringA" (
-        ByVal lpAppName As String,
-        ByVal lpKeyName As String,
-        ByVal lpDefault As String,
-        ByVal lpReturnedString As String,
-        ByVal nSize As Long) As Long
-
     ''' <summary>
     ''' Buffer length in characters for the profile-string reads.
     ''' </summary>
     Private Const MAX_STRING_LEN = 255
-    Declare Function GetPrivateProfileString Lib "kernel32" _
-        Alias "GetPrivateProfileStringA" (
-         ByVal lpAppName As String,
-         ByVal lpKeyName As String,
-         ByVal lpDefault As String,
-         ByVal lpReturnedString As System.Text.StringBuilder,
-         ByVal nSize As Integer,
-         ByVal lpFileName As String) As Integer
-
-    Declare Function WritePrivateProfileString Lib "kernel32" _
-        Alias "WritePrivateProfileStringA" (
-        ByVal lpApplicationName As String,
-        ByVal lpKeyName As String,
-        ByVal lpString As String,
-        ByVal lpFileName As String) As Long
 
     Friend Declare Function SHGetFolderPath Lib "SHFOLDER.DLL" _
     Alias "SHGetFolderPathA" (ByVal hwndOwner As Long,
@@ -102,6 +79,10 @@ Module Common
 
     Declare Function GetClassName Lib "user32" Alias "GetClassNameA" (ByVal hWnd As Long, ByVal lpClassName As String, ByVal nMaxCount As Long) As Long
     Declare Function GetWindowLong Lib "user32" Alias "GetWindowLongA" (ByVal hWnd As Long, ByVal nIndex As Long) As Long
+    ''' <summary>
+    ''' GetWindowLong index of the owner window handle.
+    ''' </summary>
+    Friend Const GWL_HWNDPARENT = -8
     Declare Function ClientToScreen Lib "user32" (ByVal hWnd As Long, ByVal lpPoint As POINTAPI) As Long
 
     Private Declare Function RegOpenKeyEx Lib "advapi32" Alias "RegOpenKeyExA" (ByVal hKey As Long, ByVal lpSubKey As String, ByVal ulOptions As Long, ByVal samDesired As Long, ByRef phkResult As Long) As Long
@@ -409,7 +390,7 @@ Module Common
 
 CleanUp:
         Beep()
-        MsgBox(SMsg, vbExclamation, RENVEVIAAppName)
+        MsgBox(SMsg, vbExclamation, AFTAppName)
 
         ' Only the negative-absolute case clears the box. An unparsable entry stays for editing
         ' because ConvertedPressure is still 0 then.
@@ -789,7 +770,7 @@ CleanUp:
 DoReturn:
         Beep()
         Cursor.Current = Cursors.Default
-        MsgBox(MsgStr, vbExclamation, RENVEVIAAppName)
+        MsgBox(MsgStr, vbExclamation, AFTAppName)
 
         With TXT_Parameter
             ' On rejection a negative entry is shown with its sign flipped, and the text is
@@ -820,6 +801,14 @@ DoReturn:
         End If
 
     End Function
+
+    ''' <summary>
+    ''' Output flag types for GetSpecialOutputFlags. TP_NOVALS is type 0, whose plotting threshold
+    ''' lies above the other flag values.
+    ''' </summary>
+    Friend Enum ErrorFlags
+        TP_NOVALS = 0
+    End Enum
 
     ''' <summary>
     ''' Returns sentinel numbers used in place of real results. Normal set: 0 gives -1E29, 1 gives
@@ -913,7 +902,7 @@ DoReturn:
         Exit Sub
 
 SysInfoErr:
-        MsgBox("System Information Is Unavailable At This Time.", vbOKOnly, RENVEVIAAppName)
+        MsgBox("System Information Is Unavailable At This Time.", vbOKOnly, AFTAppName)
     End Sub
 
     ''' <summary>
@@ -1116,23 +1105,23 @@ GetKeyError:
         Select Case LocalCSIDL
             Case CSIDL_APPDATA, CSIDL_COMMON_APPDATA, CSIDL_LOCAL_APPDATA
 
-                GetSpecialFolder = Environment.GetEnvironmentVariable("APPDATA") _
-               & "\BrimeRia\" & RENVEVIAAppName & "\" & AppVer
+                GetSpecialFolder = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) _
+               & "\BrimeRia\" & AFTAppName & "\" & AppVer
 
                 Try
                     If Not Exists(GetSpecialFolder) Then CreateDirectory(GetSpecialFolder)
                 Catch ex As Exception
                     'sometimes appdata folder is read only due to anti-virus
                     'use program data instead
-                    Dim AllUsers As String = Environment.GetEnvironmentVariable("PROGRAMDATA")
-                    SubAppDir = "BrimeRia\" & RENVEVIAAppName & "\" & AppVer
+                    Dim AllUsers As String = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData)
+                    SubAppDir = "BrimeRia\" & AFTAppName & "\" & AppVer
                     GetSpecialFolder = AllUsers & "\" & SubAppDir
                     If Dir(GetSpecialFolder, vbDirectory) = "" Then
                         GetSpecialFolder = AllUsers & "\BrimeRia"
                         If Dir(GetSpecialFolder, vbDirectory) = "" Then
                             MkDir(GetSpecialFolder)
                         End If
-                        GetSpecialFolder = AllUsers & "\BrimeRia\" & RENVEVIAAppName
+                        GetSpecialFolder = AllUsers & "\BrimeRia\" & AFTAppName
                         If Dir(GetSpecialFolder, vbDirectory) = "" Then
                             MkDir(GetSpecialFolder)
                         End If
@@ -1210,9 +1199,9 @@ GetKeyError:
         '   *  Purpose: This SUB has a passive delay in order for the computer or
         '   *           CPU capacity to be increased.
 
-        Start = Timer
+        Start = DateAndTime.Timer
 
-        Do While Timer - Start <= DelayTime
+        Do While DateAndTime.Timer - Start <= DelayTime
             Application.DoEvents()
         Loop
 
@@ -1746,7 +1735,7 @@ GetKeyError:
 
         IsPrevAppRunning = False
 
-        strMutex = "Global\" & RENVEVIAAppName
+        strMutex = "Global\" & AFTAppName
         mlngHMutex = CreateMutex(0, 0, strMutex)
         ' Read straight after CreateMutex so no later API call can overwrite the code. 183 means
         ' the mutex already existed.
@@ -1912,14 +1901,14 @@ False_reg:
         AddParen = LocalString
     End Function
 
-    Friend Sub ListSelect(ByVal Setting As Integer, ByVal List1 As RENVEVIACheckedListBox, Optional ByVal ItemDataIsObjIndex As Boolean = True)
+    Friend Sub ListSelect(ByVal Setting As Integer, ByVal List1 As AFTCheckedListBox, Optional ByVal ItemDataIsObjIndex As Boolean = True)
 
 
         '   *
         '   *  Purpose: This routine controls a set of buttons and selects or
         '   *           unselects various choices in the list as well.
         '   *
-        '   *  NOTE: ItemDataIsObjIndex reports whether the RENVEVIACheckedListBox index
+        '   *  NOTE: ItemDataIsObjIndex reports whether the AFTCheckedListBox index
         '   *        is the same as the ItemData values.
         '   *
 
@@ -1934,13 +1923,13 @@ False_reg:
 
             Select Case Setting
                 Case -1 ' Select all
-                    For i = 0 To .RENVEVIAList.Count - 1
-                        .RENVEVIAListSetCheckedItem(.RENVEVIAList(i).Value, True)
+                    For i = 0 To .AFTList.Count - 1
+                        .AFTListSetCheckedItem(.AFTList(i).Value, True)
                     Next i
 
                 Case 0 ' Unselect all
-                    For i = 0 To .RENVEVIAList.Count - 1
-                        .RENVEVIAListSetCheckedItem(.RENVEVIAList(i).Value, False)
+                    For i = 0 To .AFTList.Count - 1
+                        .AFTListSetCheckedItem(.AFTList(i).Value, False)
                     Next i
 
                 Case 1 ' Invert selections
@@ -1950,14 +1939,14 @@ False_reg:
                     ReDim Temp(.CheckedIndices.Count)
 
                     For k = 0 To .CheckedIndices.Count - 1
-                        Temp(k) = .RENVEVIAList(.CheckedIndices(k)).Value
+                        Temp(k) = .AFTList(.CheckedIndices(k)).Value
                     Next k
 
-                    For l = 0 To .RENVEVIAList.Count - 1
-                        If Temp.Contains(.RENVEVIAList(l).Value) Then
-                            .RENVEVIAListSetCheckedItem(.RENVEVIAList(l).Value, False)
+                    For l = 0 To .AFTList.Count - 1
+                        If Temp.Contains(.AFTList(l).Value) Then
+                            .AFTListSetCheckedItem(.AFTList(l).Value, False)
                         Else
-                            .RENVEVIAListSetCheckedItem(.RENVEVIAList(l).Value, True)
+                            .AFTListSetCheckedItem(.AFTList(l).Value, True)
                         End If
                     Next l
 
@@ -2113,7 +2102,7 @@ ExitSubroutine:
         Cursor.Current = Cursors.Default
 
         If (HelpContextID = -1) Then
-            MsgBox(msg, CType(IconType, MsgBoxStyle), RENVEVIAAppName)
+            MsgBox(msg, CType(IconType, MsgBoxStyle), AFTAppName)
         End If
     End Sub
 
@@ -2184,7 +2173,7 @@ ExitSubroutine:
 
     End Function
 
-    Public Function Find_ListBox_ItemData_ListIndex(ByVal LocalList As RENVEVIAListBox, ByVal ListItemData As Long) As Integer
+    Public Function Find_ListBox_ItemData_ListIndex(ByVal LocalList As AFTListBox, ByVal ListItemData As Long) As Integer
 
         '   *
         '   *  Purpose: Return the index in the list that has the associated 'ListItemData',
@@ -2197,7 +2186,7 @@ ExitSubroutine:
 
         With LocalList
             For i = 0 To .Items.Count - 1
-                If .RENVEVIAList(i).Value = ListItemData Then
+                If .AFTList(i).Value = ListItemData Then
                     Find_ListBox_ItemData_ListIndex = i
                     Exit Function
                 End If
@@ -2466,14 +2455,14 @@ ExitSubroutine:
 
     End Function
 
-    Friend Function SetTabStopsInRENVEVIAListBox(ByRef LocalRENVEVIAListBox As RENVEVIAListBox, ByRef TabStops() As Integer) As Integer
+    Friend Function SetTabStopsInAFTListBox(ByRef LocalAFTListBox As AFTListBox, ByRef TabStops() As Integer) As Integer
 
         ' The array is pinned so its address cannot move while SendMessage, which is synchronous,
         ' reads it. The pin is released right after, and LB_SETTABSTOPS takes stops in dialog
         ' units.
         Dim gch As GCHandle = GCHandle.Alloc(TabStops, GCHandleType.Pinned)
         Dim LocalPtr As IntPtr = gch.AddrOfPinnedObject
-        SetTabStopsInRENVEVIAListBox = SendMessage(LocalRENVEVIAListBox.Handle, LB_SETTABSTOPS, New IntPtr(TabStops.Length), LocalPtr)
+        SetTabStopsInAFTListBox = SendMessage(LocalAFTListBox.Handle, LB_SETTABSTOPS, New IntPtr(TabStops.Length), LocalPtr)
         gch.Free()
 
     End Function
@@ -2614,7 +2603,7 @@ ExitSubroutine:
             ' controls MUST be assigned their DEFAULT font size in vs2015 first!
             ' so as we move a control to other screens the size will automatically 
             ' be adjusted dynamically at runtime
-            ' check the RENVEVIAComboBox to see there is minimum font size check.
+            ' check the AFTComboBox to see there is minimum font size check.
             ' otherwise it will disappear on it's own if font becomes too fine.
             SetFonts(frm.Controls)
             ' Children get explicit fonts before the form's font changes, so that change does not
@@ -2623,6 +2612,17 @@ ExitSubroutine:
             frm.Font = New Font(frm.Font.FontFamily, ((frm.Font.SizeInPoints * 96) / CurrentDPI))
 
         End If
+
+    End Sub
+
+    ''' <summary>
+    ''' Sizes the form so that its client area ends Margin pixels below BottomControl.
+    ''' </summary>
+    Friend Sub SetFormHeight(ByVal Frm As Form, ByVal BottomControl As Control, ByVal Margin As Integer)
+        Dim ControlBottom As Integer
+
+        ControlBottom = Frm.PointToClient(BottomControl.Parent.PointToScreen(New Point(0, BottomControl.Bottom))).Y
+        Frm.ClientSize = New Size(Frm.ClientSize.Width, ControlBottom + Margin)
 
     End Sub
 
@@ -2645,13 +2645,13 @@ ExitSubroutine:
                 Case TypeOf c Is TextBox
                     GoTo ChangeFont
 
-                Case TypeOf c Is RENVEVIAListBox
+                Case TypeOf c Is AFTListBox
                     GoTo ChangeFont
 
-                Case TypeOf c Is RENVEVIACheckedListBox
+                Case TypeOf c Is AFTCheckedListBox
                     GoTo ChangeFont
 
-                Case TypeOf c Is RENVEVIAComboBox
+                Case TypeOf c Is AFTComboBox
                     GoTo ChangeFont
 
                 Case TypeOf c Is ListBox
@@ -2693,6 +2693,19 @@ CheckMinSize:
     ''' <summary>
     ''' Details are shown only when EXE_Mode is False. Otherwise the exception is dropped here.
     ''' </summary>
+    ''' <summary>
+    ''' Reports the error trapped by an On Error handler in ClassName.ProcName.
+    ''' </summary>
+    Friend Sub HandleError(ByVal ProcName As String, ByVal ClassName As String)
+        Dim msgText As String
+
+        msgText = "The following error has occurred in " & ClassName & "." & ProcName & ":" & vbCrLf
+        msgText = msgText & Space(6) & Err.Description
+        Beep()
+        MsgBox(msgText, MsgBoxStyle.Exclamation, AFTAppName)
+
+    End Sub
+
     Friend Sub ShowErrorMessage(ByVal ex As System.Exception, ByVal className As String, ByVal functionName As String)
         If Not EXE_Mode Then
             Dim errorTitle As String = "Error in " & className & "." & functionName & "()"
@@ -2718,13 +2731,13 @@ CheckMinSize:
                 Dim helpFile As String = Path.GetFileName(HelpFilePath)
                 Dim msg As String = "An error occurred while opening " & helpFile & "."
                 System.Media.SystemSounds.Beep.Play()
-                MsgBox(msg, vbExclamation, RENVEVIAAppName)
+                MsgBox(msg, vbExclamation, AFTAppName)
             End Try
         Else
             Dim helpFile As String = Path.GetFileName(HelpFilePath)
             Dim msg As String = "Could not find a " & helpFile & " file in your installation directory."
             System.Media.SystemSounds.Beep.Play()
-            MsgBox(msg, vbExclamation, RENVEVIAAppName)
+            MsgBox(msg, vbExclamation, AFTAppName)
         End If
 
     End Sub

@@ -118,6 +118,53 @@ Friend Class DataGridViewPrintDoc
         PrintedInputData = False
         PrintedResults = False
 
+        CellTextPadding = 4
+        CellWidthPadding = 8
+
+    End Sub
+
+    Protected Overrides Sub OnPrintPage(ByVal e As System.Drawing.Printing.PrintPageEventArgs)
+
+        MyBase.OnPrintPage(e)
+
+        mPageCount += 1
+
+        'a printer draws from its hard margins, the preview from the paper's edge
+        If PrintPreview Then
+            RealMarginBounds = e.MarginBounds
+        Else
+            RealMarginBounds = New Rectangle(e.MarginBounds.X - CInt(e.PageSettings.HardMarginX), e.MarginBounds.Y - CInt(e.PageSettings.HardMarginY), _
+                                             e.MarginBounds.Width, e.MarginBounds.Height)
+        End If
+        WorkspaceBounds = New Rectangle(RealMarginBounds.X + WorkspaceMargin, RealMarginBounds.Y + WorkspaceMargin, _
+                                        RealMarginBounds.Width - 2 * WorkspaceMargin, RealMarginBounds.Height - 2 * WorkspaceMargin)
+        Origin = WorkspaceBounds.Location
+        CurrentPoint = Origin
+
+        PrintPageHeader(e)
+
+        'the sections chosen on the print content form: 0 input data, 1 results
+        If MainForm.PrintFormats(0).Use AndAlso Not PrintedInputData Then
+            PrintInputData(e)
+            PrintedInputData = True
+            If MainForm.PrintFormats(1).Use AndAlso MainForm.PrintSectionsOnNewPages Then
+                e.HasMorePages = True
+                Exit Sub
+            End If
+        End If
+
+        If MainForm.PrintFormats(1).Use Then
+            If Not PrintedResults Then
+                PrintResults(e)
+                'PrintGrid lays out its first columns itself only on page 1
+                If mPageCount > 1 Then ColumnEnd = FindMaxColumn(e, ColumnStart, TooWide)
+            End If
+            e.HasMorePages = PrintGrid(e)
+        Else
+            e.HasMorePages = False
+        End If
+
+        mDonePrinting = Not e.HasMorePages
 
     End Sub
 
@@ -125,7 +172,7 @@ Friend Class DataGridViewPrintDoc
 
         'print a header at the top of the page
         Dim PageInfo As String
-        PageInfo = RENVEVIAAppNameVer & " Results"
+        PageInfo = AFTAppNameVer & " Results"
 
         'title aligned with left workspace boundary
         e.Graphics.DrawString(PageInfo, PageFont, Brushes.Black, CurrentPoint)
@@ -170,7 +217,7 @@ Friend Class DataGridViewPrintDoc
 
         'print the applicable data to be printed before the table
         HeaderText = "Calculation performed on " & CurrentDate.ToLongDateString & " at " & CurrentDate.ToLongTimeString & "."
-        HeaderText += vbCrLf & "Application Version: " & RENVEVIAAppName & " " & AppVersion(3) & "." & AppVersion(4) & "." & AppVersion.Substring(5) & " " & VersionDate
+        HeaderText += vbCrLf & "Application Version: " & AFTAppName & " " & AppVersion(3) & "." & AppVersion(4) & "." & AppVersion.Substring(5) & " " & VersionDate
 
         If ProjectPathName IsNot Nothing Then
             HeaderText += vbCrLf & "Input File: "

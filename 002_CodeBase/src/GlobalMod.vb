@@ -4,7 +4,6 @@ Imports System.Globalization
 Module GlobalMod
 
     Public Declare Function GetClassName Lib "user32" Alias "GetClassNameA" (ByVal hWnd As Long, ByVal lpClassName As String, ByVal nMaxCount As Long) As Long
-    Public Declare Function SetCurrentDirectory Lib "kernel32" Alias "SetCurrentDirectoryA" (ByVal lpPathName As String) As Long
 
     Public Declare Function GetWindowLong Lib "user32" Alias "GetWindowLongA" (ByVal hWnd As Long, ByVal nIndex As Long) As Long
 
@@ -56,6 +55,28 @@ Module GlobalMod
     Friend Const APP_DATA_DIR = 8
     Friend Const CPLOG_DIR = 6
 
+    ''' <summary>
+    ''' Root codes for BuildFilePath; the values are those of the path codes above.
+    ''' </summary>
+    Friend Enum PathsEnum
+        AppDirPath = APP_DIR
+        CurrentDirPath = CUR_DIR
+        SystemDirPath = SYS_DIR
+        DataDirPath = LOG_DIR
+        UserAppDataRoot = APP_DATA_DIR
+        Special = OTHER_DIR
+    End Enum
+
+    ''' <summary>
+    ''' PathObj slots: 0 is the token (debug) slot, 4 the Chempak data folder and 6 the CrypKey
+    ''' folder, the slots SetupGlobalPaths fills.
+    ''' </summary>
+    Friend Enum pathTypeEnum
+        pathDebugFile = 0
+        pathChempak = 4
+        pathFolderBase = 6
+    End Enum
+
     Friend ChempakFileData As Dictionary(Of String, List(Of Object))
     Friend WorkingFluidObj As New CFluid
 
@@ -65,8 +86,8 @@ Module GlobalMod
     Friend AppName As String
     Friend AppVer As String
     Friend AppNameVer As String
-    Friend RENVEVIAAppName As String
-    Friend RENVEVIAAppNameVer As String
+    Friend AFTAppName As String
+    Friend AFTAppNameVer As String
     Friend AppDir As String
     Friend StandaloneName As String
     Friend StandaloneNameVer As String
@@ -85,6 +106,10 @@ Module GlobalMod
     'Last output string type
 
     Friend Const Comma = ","
+
+    'Integer values of False and True
+    Friend Const FALSE_0 = 0
+    Friend Const TRUE_neg1 = -1
 
     'Version information
     Friend AppVersion As String
@@ -337,6 +362,12 @@ Module GlobalMod
         propertyCriticalPressure = 30
         propertyCriticalTemperature = 31
         propertyMax = 31
+        ''' <summary>
+        ''' Input types that carry no units or values in a project file. They lie above propertyMax,
+        ''' so no output parameter slot is given to them.
+        ''' </summary>
+        Property_MixtureFraction = 32
+        Property_VaporFraction = 33
     End Enum
 
     Friend Enum propsourceEnum
@@ -353,6 +384,13 @@ Module GlobalMod
         protectmodeCrypKey = 5
         protectmodeSeminar = 6
         protectmodeELicense = 7
+    End Enum
+
+    ''' <summary>
+    ''' Source of the INI read; NoBackupFile reads the INI file itself.
+    ''' </summary>
+    Friend Enum IniXtra
+        NoBackupFile = 0
     End Enum
 
     Friend Enum rowcolEnum
@@ -484,7 +522,7 @@ Module GlobalMod
 
     Friend AppRD As String  'Application's remote desktop code (if used)
     Friend SemRD As String  'seminar's remote desktop code(if used)
-    Friend AppKeyType As renveviaHASPKeyType
+    Friend AppKeyType As USBKeyMod.aftHASPKeyType
 
     Friend SeminarInstall As Boolean    'if True, then seminar installation was used
     Friend ViewerVersion As Boolean     'true if Viewer Version being used
@@ -639,8 +677,6 @@ Module GlobalMod
     Friend Function SendMessage(ByVal hWnd As IntPtr, ByVal wMsg As Integer, ByVal wParam As IntPtr, ByVal lParam As IntPtr) As Integer
     End Function
 
-    Friend Declare Auto Function SetDllDirectory Lib "kernel32.dll" (ByVal lpPathName As String) As Boolean
-
     <DllImport("STMCLC32.DLL", EntryPoint:="_STMPROP@100")>
     Friend Sub StmProp(ByRef IFlag As Integer, ByRef CalcOthr As Integer, ByRef Pres As Double, ByRef Temp As Double, ByRef Enth As Double, ByRef Rho As Double, ByRef Entrop As Double, ByRef Energy As Double, _
      ByRef Qual As Double, ByRef Gibbs As Double, ByRef Cp As Double, ByRef Cv As Double, ByRef Sound As Double, ByRef TCond As Double, ByRef DVisc As Double, ByRef EnthL As Double, ByRef RhoL As Double, _
@@ -774,7 +810,7 @@ Module GlobalMod
         Return Ans
     End Function
 
-    Friend Function ToUpperRENVEVIA(ByVal str As String) As String
+    Friend Function ToUpperAFT(ByVal str As String) As String
         Dim Ans As String
         Try
             ' Nothing and empty both return "", so callers never get Nothing back.
@@ -789,11 +825,11 @@ Module GlobalMod
         Return Ans
     End Function
 
-    Friend Function ToLowerRENVEVIA(ByVal str As String) As String
+    Friend Function ToLowerAFT(ByVal str As String) As String
         Dim Ans As String
         Try
             If String.IsNullOrEmpty(str) Then Return ""
-            ' Same culture rule as ToUpperRENVEVIA; Nothing and empty return "".
+            ' Same culture rule as ToUpperAFT; Nothing and empty return "".
             Ans = str.ToLower(CultureInfoObj)
         Catch ex As Exception
             Ans = str
@@ -805,4 +841,14 @@ Module GlobalMod
 
 #End Region
 
+End Module
+
+''' <summary>
+''' Report types of the output settings: index 0 is the report grid, 1 the summary data.
+''' </summary>
+Module AnalysisGlobalMod
+    Friend Enum enuReports
+        Report = 0
+        SummaryData = 1
+    End Enum
 End Module

@@ -47,11 +47,11 @@ Partial Class GraphCustomizationForm
         Me.LBL_MarkerSize = New System.Windows.Forms.Label()
         Me.LBL_SecondaryYAxis_MarkerSize = New System.Windows.Forms.Label()
         Me.LBL_PrimaryYAxis_MarkerSize = New System.Windows.Forms.Label()
-        Me.TB_SecondaryYAxis_MarkerSize = New CodeBase.RENVEVIATrackBar()
-        Me.TB_PrimaryYAxis_MarkerSize = New CodeBase.RENVEVIATrackBar()
+        Me.TB_SecondaryYAxis_MarkerSize = New CodeBase.AFTTrackBar()
+        Me.TB_PrimaryYAxis_MarkerSize = New CodeBase.AFTTrackBar()
         Me.LBL_MarkerStyle = New System.Windows.Forms.Label()
-        Me.CMB_SecondaryYAxis_MarkerStyle = New CodeBase.RENVEVIAComboBox()
-        Me.CMB_PrimaryYAxis_MarkerStyle = New CodeBase.RENVEVIAComboBox()
+        Me.CMB_SecondaryYAxis_MarkerStyle = New CodeBase.AFTComboBox()
+        Me.CMB_PrimaryYAxis_MarkerStyle = New CodeBase.AFTComboBox()
         Me.BTN_SecondaryYAxis_Color = New System.Windows.Forms.Button()
         Me.BTN_PrimaryYAxis_Color = New System.Windows.Forms.Button()
         Me.LBL_SecondaryYAxis_Bounds = New System.Windows.Forms.Label()
@@ -62,7 +62,7 @@ Partial Class GraphCustomizationForm
         Me.TXT_XAxis_Major = New System.Windows.Forms.TextBox()
         Me.GBX_Labels = New System.Windows.Forms.GroupBox()
         Me.LBL_SecondaryYAxis_Title_FontSize = New System.Windows.Forms.Label()
-        Me.TB_SecondaryYAxis_Title_FontSize = New CodeBase.RENVEVIATrackBar()
+        Me.TB_SecondaryYAxis_Title_FontSize = New CodeBase.AFTTrackBar()
         Me.TXT_SecondaryYAxis_Title = New System.Windows.Forms.TextBox()
         Me.LBL_SecondaryYAxis_Title = New System.Windows.Forms.Label()
         Me.LBL_Font = New System.Windows.Forms.Label()
@@ -72,9 +72,9 @@ Partial Class GraphCustomizationForm
         Me.LBL_PrimaryYAxis_Title_FontSize = New System.Windows.Forms.Label()
         Me.LBL_XAxis_Title_FontSize = New System.Windows.Forms.Label()
         Me.LBL_Title_FontSize = New System.Windows.Forms.Label()
-        Me.TB_PrimaryYAxis_Title_FontSize = New CodeBase.RENVEVIATrackBar()
-        Me.TB_Title_FontSize = New CodeBase.RENVEVIATrackBar()
-        Me.TB_XAxis_Title_FontSize = New CodeBase.RENVEVIATrackBar()
+        Me.TB_PrimaryYAxis_Title_FontSize = New CodeBase.AFTTrackBar()
+        Me.TB_Title_FontSize = New CodeBase.AFTTrackBar()
+        Me.TB_XAxis_Title_FontSize = New CodeBase.AFTTrackBar()
         Me.BTN_ResetToDefaults = New System.Windows.Forms.Button()
         Me.CHK_YAxis_AutoScale = New System.Windows.Forms.CheckBox()
         Me.GBX_Axes.SuspendLayout()
@@ -344,7 +344,7 @@ Partial Class GraphCustomizationForm
         Me.TB_SecondaryYAxis_MarkerSize.ColorBarPen = System.Drawing.SystemColors.ControlDark
         Me.TB_SecondaryYAxis_MarkerSize.ColorElapsedInner = System.Drawing.Color.LawnGreen
         Me.TB_SecondaryYAxis_MarkerSize.ColorElapsedOuter = System.Drawing.Color.LimeGreen
-        Me.TB_SecondaryYAxis_MarkerSize.ColorScheme = CodeBase.RENVEVIATrackBar.ColorSchemes.RENVEVIAGreen
+        Me.TB_SecondaryYAxis_MarkerSize.ColorScheme = CodeBase.AFTTrackBar.ColorSchemes.AFTGreen
         Me.TB_SecondaryYAxis_MarkerSize.ColorThumbInner = System.Drawing.SystemColors.Control
         Me.TB_SecondaryYAxis_MarkerSize.ColorThumbOuter = System.Drawing.SystemColors.Control
         Me.TB_SecondaryYAxis_MarkerSize.ColorThumbPen = System.Drawing.SystemColors.ControlDark
@@ -370,7 +370,7 @@ Partial Class GraphCustomizationForm
         Me.TB_PrimaryYAxis_MarkerSize.ColorBarPen = System.Drawing.SystemColors.ControlDark
         Me.TB_PrimaryYAxis_MarkerSize.ColorElapsedInner = System.Drawing.Color.LawnGreen
         Me.TB_PrimaryYAxis_MarkerSize.ColorElapsedOuter = System.Drawing.Color.LimeGreen
-        Me.TB_PrimaryYAxis_MarkerSize.ColorScheme = CodeBase.RENVEVIATrackBar.ColorSchemes.RENVEVIAGreen
+        Me.TB_PrimaryYAxis_MarkerSize.ColorScheme = CodeBase.AFTTrackBar.ColorSchemes.AFTGreen
         Me.TB_PrimaryYAxis_MarkerSize.ColorThumbInner = System.Drawing.SystemColors.Control
         Me.TB_PrimaryYAxis_MarkerSize.ColorThumbOuter = System.Drawing.SystemColors.Control
         Me.TB_PrimaryYAxis_MarkerSize.ColorThumbPen = System.Drawing.SystemColors.ControlDark
@@ -531,7 +531,7 @@ Partial Class GraphCustomizationForm
         Me.TB_SecondaryYAxis_Title_FontSize.ColorBarPen = System.Drawing.SystemColors.ControlDark
         Me.TB_SecondaryYAxis_Title_FontSize.ColorElapsedInner = System.Drawing.Color.LawnGreen
         Me.TB_SecondaryYAxis_Title_FontSize.ColorElapsedOuter = System.Drawing.Color.LimeGreen
-        Me.TB_SecondaryYAxis_Title_FontSize.ColorScheme = CodeBase.RENVEVIATrackBar.ColorSchemes.RENVEVIAGreen
+        Me.TB_SecondaryYAxis_Title_FontSize.ColorScheme = CodeBase.AFTTrackBar.ColorSchemes.AFTGreen
         Me.TB_SecondaryYAxis_Title_FontSize.ColorThumbInner = System.Drawing.SystemColors.Control
         Me.TB_SecondaryYAxis_Title_FontSize.ColorThumbOuter = System.Drawing.SystemColors.Control
         Me.TB_SecondaryYAxis_Title_FontSize.ColorThumbPen = System.Drawing.SystemColors.ControlDark
@@ -645,7 +645,7 @@ Partial Class GraphCustomizationForm
         Me.TB_PrimaryYAxis_Title_FontSize.ColorBarPen = System.Drawing.SystemColors.ControlDark
         Me.TB_PrimaryYAxis_Title_FontSize.ColorElapsedInner = System.Drawing.Color.LawnGreen
         Me.TB_PrimaryYAxis_Title_FontSize.ColorElapsedOuter = System.Drawing.Color.LimeGreen
-        Me.TB_PrimaryYAxis_Title_FontSize.ColorScheme = CodeBase.RENVEVIATrackBar.ColorSchemes.RENVEVIAGreen
+        Me.TB_PrimaryYAxis_Title_FontSize.ColorScheme = CodeBase.AFTTrackBar.ColorSchemes.AFTGreen
         Me.TB_PrimaryYAxis_Title_FontSize.ColorThumbInner = System.Drawing.SystemColors.Control
         Me.TB_PrimaryYAxis_Title_FontSize.ColorThumbOuter = System.Drawing.SystemColors.Control
         Me.TB_PrimaryYAxis_Title_FontSize.ColorThumbPen = System.Drawing.SystemColors.ControlDark
@@ -671,7 +671,7 @@ Partial Class GraphCustomizationForm
         Me.TB_Title_FontSize.ColorBarPen = System.Drawing.SystemColors.ControlDark
         Me.TB_Title_FontSize.ColorElapsedInner = System.Drawing.Color.LawnGreen
         Me.TB_Title_FontSize.ColorElapsedOuter = System.Drawing.Color.LimeGreen
-        Me.TB_Title_FontSize.ColorScheme = CodeBase.RENVEVIATrackBar.ColorSchemes.RENVEVIAGreen
+        Me.TB_Title_FontSize.ColorScheme = CodeBase.AFTTrackBar.ColorSchemes.AFTGreen
         Me.TB_Title_FontSize.ColorThumbInner = System.Drawing.SystemColors.Control
         Me.TB_Title_FontSize.ColorThumbOuter = System.Drawing.SystemColors.Control
         Me.TB_Title_FontSize.ColorThumbPen = System.Drawing.SystemColors.ControlDark
@@ -697,7 +697,7 @@ Partial Class GraphCustomizationForm
         Me.TB_XAxis_Title_FontSize.ColorBarPen = System.Drawing.SystemColors.ControlDark
         Me.TB_XAxis_Title_FontSize.ColorElapsedInner = System.Drawing.Color.LawnGreen
         Me.TB_XAxis_Title_FontSize.ColorElapsedOuter = System.Drawing.Color.LimeGreen
-        Me.TB_XAxis_Title_FontSize.ColorScheme = CodeBase.RENVEVIATrackBar.ColorSchemes.RENVEVIAGreen
+        Me.TB_XAxis_Title_FontSize.ColorScheme = CodeBase.AFTTrackBar.ColorSchemes.AFTGreen
         Me.TB_XAxis_Title_FontSize.ColorThumbInner = System.Drawing.SystemColors.Control
         Me.TB_XAxis_Title_FontSize.ColorThumbOuter = System.Drawing.SystemColors.Control
         Me.TB_XAxis_Title_FontSize.ColorThumbPen = System.Drawing.SystemColors.ControlDark
@@ -779,9 +779,9 @@ Partial Class GraphCustomizationForm
     Friend WithEvents GBX_Axes As System.Windows.Forms.GroupBox
     Friend WithEvents GBX_Labels As System.Windows.Forms.GroupBox
     Friend WithEvents BTN_ResetToDefaults As System.Windows.Forms.Button
-    Friend WithEvents TB_Title_FontSize As RENVEVIATrackBar
-    Friend WithEvents TB_XAxis_Title_FontSize As RENVEVIATrackBar
-    Friend WithEvents TB_PrimaryYAxis_Title_FontSize As RENVEVIATrackBar
+    Friend WithEvents TB_Title_FontSize As AFTTrackBar
+    Friend WithEvents TB_XAxis_Title_FontSize As AFTTrackBar
+    Friend WithEvents TB_PrimaryYAxis_Title_FontSize As AFTTrackBar
     Friend WithEvents LBL_PrimaryYAxis_Title_FontSize As System.Windows.Forms.Label
     Friend WithEvents LBL_XAxis_Title_FontSize As System.Windows.Forms.Label
     Friend WithEvents LBL_Title_FontSize As System.Windows.Forms.Label
@@ -793,7 +793,7 @@ Partial Class GraphCustomizationForm
     Friend WithEvents TXT_XAxis_Major As System.Windows.Forms.TextBox
     Friend WithEvents LBL_Major As System.Windows.Forms.Label
     Friend WithEvents LBL_SecondaryYAxis_Title_FontSize As System.Windows.Forms.Label
-    Friend WithEvents TB_SecondaryYAxis_Title_FontSize As RENVEVIATrackBar
+    Friend WithEvents TB_SecondaryYAxis_Title_FontSize As AFTTrackBar
     Friend WithEvents TXT_SecondaryYAxis_Title As System.Windows.Forms.TextBox
     Friend WithEvents LBL_SecondaryYAxis_Title As System.Windows.Forms.Label
     Friend WithEvents LBL_SecondaryYAxis_Bounds As System.Windows.Forms.Label
@@ -801,13 +801,13 @@ Partial Class GraphCustomizationForm
     Friend WithEvents TXT_SecondaryYAxis_Maximum As System.Windows.Forms.TextBox
     Friend WithEvents BTN_SecondaryYAxis_Color As System.Windows.Forms.Button
     Friend WithEvents BTN_PrimaryYAxis_Color As System.Windows.Forms.Button
-    Friend WithEvents CMB_SecondaryYAxis_MarkerStyle As RENVEVIAComboBox
-    Friend WithEvents CMB_PrimaryYAxis_MarkerStyle As RENVEVIAComboBox
+    Friend WithEvents CMB_SecondaryYAxis_MarkerStyle As AFTComboBox
+    Friend WithEvents CMB_PrimaryYAxis_MarkerStyle As AFTComboBox
     Friend WithEvents LBL_MarkerStyle As System.Windows.Forms.Label
     Friend WithEvents LBL_SecondaryYAxis_MarkerSize As System.Windows.Forms.Label
     Friend WithEvents LBL_PrimaryYAxis_MarkerSize As System.Windows.Forms.Label
-    Friend WithEvents TB_SecondaryYAxis_MarkerSize As RENVEVIATrackBar
-    Friend WithEvents TB_PrimaryYAxis_MarkerSize As RENVEVIATrackBar
+    Friend WithEvents TB_SecondaryYAxis_MarkerSize As AFTTrackBar
+    Friend WithEvents TB_PrimaryYAxis_MarkerSize As AFTTrackBar
     Friend WithEvents LBL_MarkerSize As System.Windows.Forms.Label
     Friend WithEvents LBL_Markers As System.Windows.Forms.Label
     Friend WithEvents CHK_SecondaryYAxis_AutoScale As System.Windows.Forms.CheckBox

@@ -175,7 +175,7 @@ Friend Class GraphCustomizationForm
         'Populate the combo box
         LoadMarkerStyleComboBox(CMB_PrimaryYAxis_MarkerStyle)
         'Display the current setting for marker style
-        CMB_PrimaryYAxis_MarkerStyle.RENVEVIAListSetSelectedItem(DefaultPrimarySeries.MarkerStyle)
+        CMB_PrimaryYAxis_MarkerStyle.AFTListSetSelectedItem(DefaultPrimarySeries.MarkerStyle)
         ' The marker size track bars range over 1..30.
         TB_PrimaryYAxis_MarkerSize.Value = DefaultPrimarySeries.MarkerSize
         LBL_PrimaryYAxis_MarkerSize.Text = TB_PrimaryYAxis_MarkerSize.Value.ToString
@@ -235,7 +235,7 @@ Friend Class GraphCustomizationForm
                 'Populate the combo box
                 LoadMarkerStyleComboBox(CMB_SecondaryYAxis_MarkerStyle)
                 'Display the current setting for the marker style
-                CMB_SecondaryYAxis_MarkerStyle.RENVEVIAListSetSelectedItem(DefaultSecondarySeries.MarkerStyle)
+                CMB_SecondaryYAxis_MarkerStyle.AFTListSetSelectedItem(DefaultSecondarySeries.MarkerStyle)
                 TB_SecondaryYAxis_MarkerSize.Value = DefaultSecondarySeries.MarkerSize
                 LBL_SecondaryYAxis_MarkerSize.Text = TB_SecondaryYAxis_MarkerSize.Value.ToString
             End If
@@ -320,20 +320,20 @@ Friend Class GraphCustomizationForm
 
     'Populates the combo box with possible marker styles
     'comboBox: The combo box to populate with info
-    Private Sub LoadMarkerStyleComboBox(ByVal comboBox As RENVEVIAComboBox)
+    Private Sub LoadMarkerStyleComboBox(ByVal comboBox As AFTComboBox)
         comboBox.BindStart()
 
         'Add items in a specific order
-        comboBox.RENVEVIAListAdd("None", MarkerStyle.None)
-        comboBox.RENVEVIAListAdd("Circle", MarkerStyle.Circle)
-        comboBox.RENVEVIAListAdd("Cross", MarkerStyle.Cross)
-        comboBox.RENVEVIAListAdd("Diamond", MarkerStyle.Diamond)
-        comboBox.RENVEVIAListAdd("Square", MarkerStyle.Square)
-        comboBox.RENVEVIAListAdd("Star (4-pointed)", MarkerStyle.Star4)
-        comboBox.RENVEVIAListAdd("Star (5-pointed)", MarkerStyle.Star5)
-        comboBox.RENVEVIAListAdd("Star (6-pointed)", MarkerStyle.Star6)
-        comboBox.RENVEVIAListAdd("Star (10-pointed)", MarkerStyle.Star10)
-        comboBox.RENVEVIAListAdd("Triangle", MarkerStyle.Triangle)
+        comboBox.AFTListAdd("None", MarkerStyle.None)
+        comboBox.AFTListAdd("Circle", MarkerStyle.Circle)
+        comboBox.AFTListAdd("Cross", MarkerStyle.Cross)
+        comboBox.AFTListAdd("Diamond", MarkerStyle.Diamond)
+        comboBox.AFTListAdd("Square", MarkerStyle.Square)
+        comboBox.AFTListAdd("Star (4-pointed)", MarkerStyle.Star4)
+        comboBox.AFTListAdd("Star (5-pointed)", MarkerStyle.Star5)
+        comboBox.AFTListAdd("Star (6-pointed)", MarkerStyle.Star6)
+        comboBox.AFTListAdd("Star (10-pointed)", MarkerStyle.Star10)
+        comboBox.AFTListAdd("Triangle", MarkerStyle.Triangle)
 
         comboBox.BindEnd()
 
@@ -537,7 +537,7 @@ Friend Class GraphCustomizationForm
         Dim UserChoice As MsgBoxResult
 
         Msg = "Are you sure you want to reset to the default settings?"
-        UserChoice = MsgBox(Msg, MsgBoxStyle.Question + MsgBoxStyle.YesNo, RENVEVIAAppName)
+        UserChoice = MsgBox(Msg, MsgBoxStyle.Question + MsgBoxStyle.YesNo, AFTAppName)
         ' A YesNo box returns only Yes or No, so anything but No proceeds.
         If UserChoice = MsgBoxResult.No Then Exit Sub
 
@@ -602,7 +602,7 @@ Friend Class GraphCustomizationForm
         TXT_PrimaryYAxis_Minimum.Text = DefaultPrimaryYAxis.Minimum
         TXT_PrimaryYAxis_Maximum.Text = DefaultPrimaryYAxis.Maximum
         TXT_PrimaryYAxis_Major.Text = DefaultPrimaryYAxis.Interval
-        CMB_PrimaryYAxis_MarkerStyle.RENVEVIAListSetSelectedItem(DefaultPrimarySeries.MarkerStyle)
+        CMB_PrimaryYAxis_MarkerStyle.AFTListSetSelectedItem(DefaultPrimarySeries.MarkerStyle)
         TB_PrimaryYAxis_MarkerSize.Value = DefaultPrimarySeries.MarkerSize
         LBL_PrimaryYAxis_MarkerSize.Text = TB_PrimaryYAxis_MarkerSize.Value.ToString
         CHK_PrimaryYAxis_AutoScale.Checked = True
@@ -634,7 +634,7 @@ Friend Class GraphCustomizationForm
                 SecondarySeries.MarkerStyle = DefaultSecondarySeries.MarkerStyle
 
                 'Update the secondary y axis marker style and size dialog box
-                CMB_SecondaryYAxis_MarkerStyle.RENVEVIAListSetSelectedItem(DefaultSecondarySeries.MarkerStyle)
+                CMB_SecondaryYAxis_MarkerStyle.AFTListSetSelectedItem(DefaultSecondarySeries.MarkerStyle)
                 TB_SecondaryYAxis_MarkerSize.Value = DefaultSecondarySeries.MarkerSize
                 LBL_SecondaryYAxis_MarkerSize.Text = TB_SecondaryYAxis_MarkerSize.Value.ToString
             End If
@@ -917,7 +917,7 @@ Friend Class GraphCustomizationForm
 
         If Result <> DialogResult.OK Then
             Dim Msg As String = "An error occurred while setting your font."
-            MsgBox(Msg, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+            MsgBox(Msg, MsgBoxStyle.Exclamation, AFTAppName)
             Exit Sub
         End If
 
@@ -994,7 +994,7 @@ Friend Class GraphCustomizationForm
 
         If Result <> DialogResult.OK Then
             Dim Msg As String = "An error occurred while setting your font."
-            MsgBox(Msg, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+            MsgBox(Msg, MsgBoxStyle.Exclamation, AFTAppName)
             Exit Sub
         End If
 
@@ -1098,13 +1098,13 @@ Friend Class GraphCustomizationForm
         ' SelectionChangeCommitted fires only on a user choice, not on SelectedIndex or selection
         ' set from code. The stored item value is the MarkerStyle added in
         ' LoadMarkerStyleComboBox.
-        PrimarySeries.MarkerStyle = CType(CMB_PrimaryYAxis_MarkerStyle.RENVEVIAListSelectedValue, MarkerStyle)
+        PrimarySeries.MarkerStyle = CType(CMB_PrimaryYAxis_MarkerStyle.AFTListSelectedValue, MarkerStyle)
     End Sub
 
     'Changes the marker style for the secondary y axis
     Private Sub CMB_SecondaryYAxis_MarkerStyle_SelectionChangeCommitted(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CMB_SecondaryYAxis_MarkerStyle.SelectionChangeCommitted
         If Loading Then Exit Sub
-        SecondarySeries.MarkerStyle = CType(CMB_SecondaryYAxis_MarkerStyle.RENVEVIAListSelectedValue, MarkerStyle)
+        SecondarySeries.MarkerStyle = CType(CMB_SecondaryYAxis_MarkerStyle.AFTListSelectedValue, MarkerStyle)
     End Sub
 
     'Changes the marker size for the primary y axis

@@ -65,4 +65,38 @@ Public Class GraphPrintDocument
 
     End Sub
 
+    Protected Overrides Sub OnPrintPage(ByVal e As System.Drawing.Printing.PrintPageEventArgs)
+
+        MyBase.OnPrintPage(e)
+        Me.mPageCount += 1
+
+        ' A printer draws from its hard margins, the preview from the paper's edge.
+        If PrintPreview Then
+            Me.RealMarginBounds = e.MarginBounds
+        Else
+            Me.RealMarginBounds = New Rectangle(e.MarginBounds.X - CInt(e.PageSettings.HardMarginX), e.MarginBounds.Y - CInt(e.PageSettings.HardMarginY), _
+                                                e.MarginBounds.Width, e.MarginBounds.Height)
+        End If
+        Me.WorkspaceBounds = New Rectangle(Me.RealMarginBounds.X + Me.WorkspaceMargin, Me.RealMarginBounds.Y + Me.WorkspaceMargin, _
+                                           Me.RealMarginBounds.Width - 2 * Me.WorkspaceMargin, Me.RealMarginBounds.Height - 2 * Me.WorkspaceMargin)
+        Me.Origin = Me.WorkspaceBounds.Location
+        Me.CurrentPoint = Me.Origin
+
+        ' Title on the left and the date on the right, then the graph in the rest of the page.
+        Dim PageInfo As String = AFTAppNameVer & " Graph"
+        e.Graphics.DrawString(PageInfo, Me.Font, Brushes.Black, Me.CurrentPoint)
+        Dim DateFormat As New StringFormat
+        DateFormat.Alignment = StringAlignment.Far
+        e.Graphics.DrawString(Me.CurrentDate.ToString, Me.Font, Brushes.Black, New Point(Me.WorkspaceBounds.Right, Me.CurrentPoint.Y), DateFormat)
+        Me.CurrentPoint.Y += CInt(e.Graphics.MeasureString(PageInfo, Me.Font).Height * 2)
+
+        Dim GraphBounds As New Rectangle(Me.WorkspaceBounds.X, Me.CurrentPoint.Y, Me.WorkspaceBounds.Width, Me.WorkspaceBounds.Bottom - Me.CurrentPoint.Y)
+        Me.Graph.Printing.PrintPaint(e.Graphics, GraphBounds)
+        e.Graphics.DrawRectangle(Pens.Black, Me.RealMarginBounds)
+
+        e.HasMorePages = False
+        Me.mDonePrinting = True
+
+    End Sub
+
 End Class

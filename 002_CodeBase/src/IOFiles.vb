@@ -1513,7 +1513,7 @@ ReadLastFilesExit:
                 tempLen = Len(LastFile(i))
                 Do
                     'reads the file name without the directory
-                    If Mid(LastFile(i), tempLen, 1) = "\" Or tempLen = 0 Then Exit Do
+                    If tempLen = 0 OrElse Mid(LastFile(i), tempLen, 1) = "\" Then Exit Do
                     tempLen = tempLen - 1
                 Loop
 
@@ -1942,6 +1942,60 @@ CouldntReadINI:
         Return buf
 
     End Function
+
+    ''' <summary>
+    ''' Sets the names of the files the program reads and writes. Runs after SetupGlobalPaths, so
+    ''' the INI name comes from its search path (PathObj(1)). A missing INI is created empty, since
+    ''' the INI readers open it before they look for their sections.
+    ''' </summary>
+    Friend Sub SetInitialFileNames()
+
+        If EXE_Mode Then On Error Resume Next
+
+        Dim filHand As Integer
+
+        INI_FileName = PathObj(1).FileNameAndPath
+        HelpFilePath = BuildFilePath("CPView" & AppVer(0) & ".chm", 1, 0)
+
+        If Not FileExists(INI_FileName) Then
+            filHand = FreeFile()
+            FileOpen(filHand, INI_FileName, OpenMode.Output)
+            FileClose(filHand)
+        End If
+
+    End Sub
+
+    ''' <summary>
+    ''' Ensures that the INI file exists and can be opened before user defaults are read from it.
+    ''' ErrorFlag comes back True, after a message, when it cannot.
+    ''' </summary>
+    Friend Sub CheckINIFile(ByRef ErrorFlag As Boolean)
+
+        On Error Resume Next
+
+        Dim filHand As Integer
+        Dim errString As String
+
+        ErrorFlag = False
+        filHand = FreeFile()
+        FileOpen(filHand, INI_FileName, OpenMode.Input)
+        ' Error 53 is the file-not-found number, and it gets its own message.
+        If Err.Number = 53 Then
+            errString = INI_FileName & " file not found. Defaults must first be set"
+            errString &= " before they can be recalled as user defaults."
+            MsgBox(errString, MsgBoxStyle.Exclamation, AFTAppName)
+            ErrorFlag = True
+        ElseIf Err.Number <> 0 Then
+            errString = "The following error occurred when opening file " & INI_FileName & ":" & vbCrLf
+            errString &= vbCrLf & "      " & Err.Description & vbCrLf
+            errString &= vbCrLf & "User defaults not obtained."
+            MsgBox(errString, MsgBoxStyle.Exclamation, AFTAppName)
+            ErrorFlag = True
+        End If
+
+        FileClose(filHand)
+
+    End Sub
 
     ''' <summary>
     ''' Get paths from the control.aft file.

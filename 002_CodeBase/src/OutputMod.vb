@@ -1,6 +1,29 @@
 Imports CompData
 
 Module OutputMod
+
+    ''' <summary>
+    ''' Unit type of an output parameter: the index of its unit family (the GlobalMod *_UNITS
+    ''' values), or NO_UNITS.
+    ''' </summary>
+    Friend Enum ParameterEnum
+        NONE = NO_UNITS
+        VELOCITY = VELOCITY_UNITS
+        PRESSURE = PRESSURE_UNITS
+        TEMPERATURE = TEMPERATURE_UNITS
+        DENSITY = DENSITY_UNITS
+        THERMAL_CONDUCTIVITY = CONDUCTIVITY_UNITS
+        HEAT_CAPACITY_L = SPECIFICHEAT_UNITS
+        VISCOSITY = VISCOSITY_UNITS
+        ENTHALPY = ENTHALPY_UNITS
+        QUALITY = PERCENT_UNITS
+        SPECIFIC_VOLUME = SPECIFIC_VOLUME_UNITS
+        KINEMATIC_VISCOSITY = KINEMATIC_VISCOSITY_UNITS
+        SURFACE_TENSION = SURFACE_TENSION_UNITS
+        VOLUME_EXPANSIVITY = BETA_UNITS
+        DELTA_TEMPERATURE = TEMPERATURE_DIFF_UNITS
+        ENTROPY = ENTROPY_UNITS
+    End Enum
     '******************************************************************************************************
     '*  BuildGridHeader
     '*
@@ -564,7 +587,7 @@ Module OutputMod
     '
     '   PURPOSE: Load parameter units combo box
     '**************************************************************************************************************************************************************************
-    Friend Sub LoadParamComboBox(ByVal combo As CodeBase.Controls.AFTComboBox, ByVal index As Integer, ByVal units As String)
+    Friend Sub LoadParamComboBox(ByVal combo As CodeBase.AFTComboBox, ByVal index As Integer, ByVal units As String)
         ' In EXE mode errors are skipped statement by statement, so a units string that cannot
         ' be selected does not stop the load.
         If EXE_Mode Then On Error Resume Next
@@ -580,7 +603,7 @@ Module OutputMod
             End If
 
             'Coded copied from frmOutputPref but with increased function to be used for any container
-            CodeBase.Controls.Units.LoadUnitsInControl(combo, .UnitType)
+            Global.CodeBase.Units.LoadUnitsInControl(combo, .UnitType)
             ' When units is EMPTY_VALUE, the selection is left as LoadUnitsInControl set it.
             If units <> EMPTY_VALUE Then combo.AFTListSetSelectedItem(units)
 

@@ -542,7 +542,7 @@ Friend Class OutputPreferenceForm
                         PropOutputParams(queryNum).TempUnits = Trim(CMB_TempUnits.AFTListSelectedNameText)
                         ' An entry's Value is the parameter ID. This form also uses that ID as the
                         ' PropOutputParams index.
-                        LST_ShowParameters.AFTListChangeNameText(LST_ShowParameters.AFTListGetIndex(queryNum), PropOutputParams(queryNum).OutputCtrlName & vbTab & PropOutputParams(queryNum).TempUnits)
+                        LST_ShowParameters.AFTListChangeNameText(LST_ShowParameters.AFTListGetIndex(CInt(queryNum)), PropOutputParams(queryNum).OutputCtrlName & vbTab & PropOutputParams(queryNum).TempUnits)
                         Exit For
                     End If
                 Next jndex

@@ -2,6 +2,14 @@ Friend Class PrintFormatForm
 
     ' Printing Options Dialog
 
+    ' Values of FormatType, as its Select Case reads them.
+    Friend Enum PrintFormatEnum
+        Print = 0
+        Export = 1
+        Save = 2
+        SaveAs = 3
+    End Enum
+
     Dim mvarFormatType As Integer
 
 
@@ -129,6 +137,11 @@ Friend Class PrintFormatForm
 
         Select Case FormatType
             Case 0 ' Normal Printing
+                ' The results are laid out on pages and shown in the preview, which prints them.
+                Dim PrintDoc As New DataGridViewPrintDoc(MainForm.GRD_Output)
+                Dim PrintPreviewDlg As New PrintPreviewForm(PrintDoc)
+                Cursor.Current = System.Windows.Forms.Cursors.Default
+                PrintPreviewDlg.ShowDialog()
 
             Case 1 ' Export Output 
                 Dim DLG As New SaveFileDialog

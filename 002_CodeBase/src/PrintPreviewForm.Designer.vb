@@ -24,9 +24,9 @@ Partial Class PrintPreviewForm
     Private Sub InitializeComponent()
         Me.BTN_Close = New System.Windows.Forms.Button
         Me.PVW_PrintPreview = New System.Windows.Forms.PrintPreviewControl
-        Me.PNL_PrintPreview = New RENVEVIAPanel
+        Me.PNL_PrintPreview = New AFTPanel
         Me.BTN_Print = New System.Windows.Forms.Button
-        Me.CMB_Zoom = New RENVEVIAComboBox
+        Me.CMB_Zoom = New AFTComboBox
         Me.LBL_Zoom = New System.Windows.Forms.Label
         Me.TXT_Page = New System.Windows.Forms.TextBox
         Me.LBL_PageCount = New System.Windows.Forms.Label
@@ -170,9 +170,9 @@ Partial Class PrintPreviewForm
     End Sub
     Friend WithEvents BTN_Close As System.Windows.Forms.Button
     Friend WithEvents PVW_PrintPreview As System.Windows.Forms.PrintPreviewControl
-    Friend WithEvents PNL_PrintPreview As CodeBase.RENVEVIAPanel
+    Friend WithEvents PNL_PrintPreview As CodeBase.AFTPanel
     Friend WithEvents BTN_Print As System.Windows.Forms.Button
-    Friend WithEvents CMB_Zoom As CodeBase.RENVEVIAComboBox
+    Friend WithEvents CMB_Zoom As CodeBase.AFTComboBox
     Friend WithEvents LBL_Zoom As System.Windows.Forms.Label
     Friend WithEvents TXT_Page As System.Windows.Forms.TextBox
     Friend WithEvents LBL_PageCount As System.Windows.Forms.Label

@@ -41,14 +41,14 @@ Friend Class PrintPreviewForm
 
         CMB_Zoom.BindStart()
         ' The value -1 stands for automatic zoom and is checked on selection.
-        CMB_Zoom.RENVEVIAListAdd("Auto", -1)
-        CMB_Zoom.RENVEVIAListAdd("500%", 500)
-        CMB_Zoom.RENVEVIAListAdd("200%", 200)
-        CMB_Zoom.RENVEVIAListAdd("100%", 100)
-        CMB_Zoom.RENVEVIAListAdd("50%", 50)
-        CMB_Zoom.RENVEVIAListAdd("25%", 25)
+        CMB_Zoom.AFTListAdd("Auto", -1)
+        CMB_Zoom.AFTListAdd("500%", 500)
+        CMB_Zoom.AFTListAdd("200%", 200)
+        CMB_Zoom.AFTListAdd("100%", 100)
+        CMB_Zoom.AFTListAdd("50%", 50)
+        CMB_Zoom.AFTListAdd("25%", 25)
         CMB_Zoom.BindEnd()
-        CMB_Zoom.RENVEVIAListSetSelectedItem(-1)
+        CMB_Zoom.AFTListSetSelectedItem(-1)
         PVW_PrintPreview.AutoZoom = True
 
         Loading = False
@@ -168,12 +168,12 @@ Friend Class PrintPreviewForm
 
         If Loading = True Then Exit Sub
 
-        If CMB_Zoom.RENVEVIAListSelectedValue = -1 Then
+        If CMB_Zoom.AFTListSelectedValue = -1 Then
             PVW_PrintPreview.AutoZoom = True
         Else
             PVW_PrintPreview.AutoZoom = False
             ' A list value of 200 gives a Zoom of 2.0.
-            PVW_PrintPreview.Zoom = CMB_Zoom.RENVEVIAListSelectedValue / 100
+            PVW_PrintPreview.Zoom = CMB_Zoom.AFTListSelectedValue / 100
         End If
 
     End Sub

@@ -3,21 +3,6 @@ Option Compare Text
 Partial Module Units
 
     'Universally Constant Units Conversion Factors 
-    Const DAY_TO_SEC As Double = 24.0 * 60.0 * 60.0
-    ''' <summary>
-    ''' 2000 / 3600 is about 0.5556, which is also 5/9. Convert_From_DeltaRankine reuses this
-    ''' constant for Celsius and Kelvin differences, so changing it changes those factors too.
-    ''' </summary>
-    Const TPH_TO_LBMPS As Double = 2000.0 / (60.0 * 60.0)
-    ''' <summary>
-    ''' About 7.4805 gallons in one cubic foot. Both the gal/sec flow factor and the gal volume
-    ''' factor use it.
-    ''' </summary>
-    Const LBMPGAL_TO_LBMFT3 As Double = 7.480516993490453
-    ''' <summary>
-    ''' About 1728 cubic inches per cubic foot, returned as the in3/sec flow factor.
-    ''' </summary>
-    Const LBMPIN3_TO_LBMFT3 As Double = 1728.0000110592
 
     ''' <summary>
     ''' Returns the factor that a power in Btu/s is multiplied by to express it in the named unit.

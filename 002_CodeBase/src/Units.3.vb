@@ -4,14 +4,6 @@ Option Explicit On
 Imports VB = Microsoft.VisualBasic
 Partial Module Units
 
-  Private Const DAY_TO_SEC As Double = 86400
-  ''' <summary>
-  ''' 2.204623/3600 lbm/s per kg/h. The minute and day constants use /60 and /86400 in the same way.
-  ''' </summary>
-  Private Const KGPM_TO_LBMPS As Double = 0.03674371666666667
-  Private Const KGPH_TO_LBMPS As Double = 0.0006123952777777778
-  Private Const KGPD_TO_LBMPS As Double = 2.551646990740741E-05
-  Private Const CM2PS_TO_CSTOKE As Double = 100
 
   '+++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++
   '   Names		   Function Convert_From_lbm_ft3
@@ -62,7 +54,7 @@ Partial Module Units
         Msg = Msg + " conversion routine. Subsequent processing may be in error. Unknown units are:" + vbCrLf + vbCrLf
         Msg = Msg + Space(6) + UserUnits
         VB.Beep()
-        MsgBox(Msg, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+        MsgBox(Msg, MsgBoxStyle.Exclamation, AFTAppName)
         Convert_From_lbm_ft3 = 1
     End Select
 
@@ -116,7 +108,7 @@ Partial Module Units
         Msg = Msg + " conversion routine. Subsequent processing may be in error. Unknown units are:" + vbCrLf + vbCrLf
         Msg = Msg + Space(6) + UserUnits
         VB.Beep()
-        MsgBox(Msg, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, RENVEVIAAppName)
+        MsgBox(Msg, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, AFTAppName)
         Convert_From_lbm_p_sec_ft = 1 'Force a silly value to maybe make program not crash so *** hard ****
     End Select
 
@@ -247,7 +239,7 @@ Partial Module Units
         Msg = Msg + " conversion routine. Subsequent processing may be in error. Unknown units are:" + vbCrLf + vbCrLf
         Msg = Msg + Space(6) + UserUnits
         VB.Beep()
-        MsgBox(Msg, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+        MsgBox(Msg, MsgBoxStyle.Exclamation, AFTAppName)
         Convert_from_lbm_s = 1 'Force a silly value to maybe make program not crash so *** hard ****
     End Select
   End Function
@@ -311,7 +303,7 @@ Partial Module Units
         Msg = Msg + " conversion routine. Subsequent processing may be in error. Unknown units are:" + vbCrLf + vbCrLf
         Msg = Msg + Space(6) + UserUnits
         VB.Beep()
-        MsgBox(Msg, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+        MsgBox(Msg, MsgBoxStyle.Exclamation, AFTAppName)
         Convert_From_psiaOLD = 1 'Force a silly value to maybe make program not crash so *** hard ****
     End Select
   End Function
@@ -362,7 +354,7 @@ Partial Module Units
         Msg = Msg + " conversion routine. Subsequent processing may be in error. Unknown units are:" + vbCrLf + vbCrLf
         Msg = Msg + Space(6) + UserUnits
         VB.Beep()
-        MsgBox(Msg, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+        MsgBox(Msg, MsgBoxStyle.Exclamation, AFTAppName)
         Convert_From_psiaPerFt = 1 'Force a silly value to maybe make program not crash so *** hard ****
     End Select
 
@@ -413,7 +405,7 @@ Partial Module Units
         Msg = Msg + " conversion routine. Subsequent processing may be in error. Unknown units are:" + vbCrLf + vbCrLf
         Msg = Msg + Space(6) + UserUnits
         VB.Beep()
-        MsgBox(Msg, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, RENVEVIAAppName)
+        MsgBox(Msg, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, AFTAppName)
         Convert_From_s2_ft5 = 1 'Force a silly value to maybe make program not crash so *** hard ****
     End Select
   End Function
@@ -455,7 +447,7 @@ Partial Module Units
         Msg = Msg + " conversion routine. Subsequent processing may be in error. Unknown units are:" + vbCrLf + vbCrLf
         Msg = Msg + Space(6) + UserUnits
         VB.Beep()
-        MsgBox(Msg, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+        MsgBox(Msg, MsgBoxStyle.Exclamation, AFTAppName)
         Convert_To_Btu_p_hr_ft_R = 1 'Force a silly value to maybe make program not crash so *** hard ****
     End Select
   End Function
@@ -488,7 +480,7 @@ Partial Module Units
         Msg = Msg + " conversion routine. Subsequent processing may be in error. Unknown units are:" + vbCrLf + vbCrLf
         Msg = Msg + Space(6) + UserUnits
         VB.Beep()
-        MsgBox(Msg, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+        MsgBox(Msg, MsgBoxStyle.Exclamation, AFTAppName)
         Convert_To_Btu_p_hr_ft2_R = 1 'Force a silly value to maybe make program not crash so *** hard ****
     End Select
   End Function

@@ -2,55 +2,7 @@ Option Compare Text
 Imports VB = Microsoft.VisualBasic
 Partial Module Units
 
-    ''' <summary>
-    ''' Each flow constant here is the per-second factor from Convert_To_CFS divided by 60, 3600 or
-    ''' 86400. For example, M3PM = 35.31467 / 60 = 0.5885778 and ACREFTPH = 43560 / 3600 = 12.1.
-    ''' </summary>
-    Private Const M3PM_TO_FT3PS As Double = 0.5885778333333334
-    Private Const M3PH_TO_FT3PS As Double = 0.009809630555555556
-    Private Const M3PD_TO_FT3PS As Double = 0.00040873460648148147
-    Private Const CM3PM_TO_FT3PS As Double = 5.885778333333333E-07
-    Private Const CM3PH_TO_FT3PS As Double = 9.809630555555555E-09
-    Private Const MM3PM_TO_FT3PS As Double = 5.885778333333333E-10
-    Private Const MM3PH_TO_FT3PS As Double = 9.809630555555556E-12
-    Private Const LPM_TO_FT3PS As Double = 0.0005885778333333333
-    Private Const LPH_TO_FT3PS As Double = 9.809630555555555E-06
-    Private Const IN3PM_TO_FT3PS As Double = 9.645061666666666E-06
-    Private Const IN3PH_TO_FT3PS As Double = 1.6075102777777779E-07
-    ''' <summary>
-    ''' GPM = 0.1336806 / 60 = 0.00222801 (US gallons). The gal-UK constants use their own
-    ''' per-second factor.
-    ''' </summary>
-    Friend Const GPM_TO_FT3PS As Double = 0.0022280100000000003
-    Private Const GPH_TO_FT3PS As Double = 3.7133500000000006E-05
-    Private Const GPD_TO_FT3PS As Double = 1.5472291666666667E-06
-    Private Const GUKPS_TO_FT3PS As Double = 0.16055040060000003
-    Private Const GUKPM_TO_FT3PS As Double = 0.0026758400100000005
-    Private Const GUKPH_TO_FT3PS As Double = 4.459733350000001E-05
-    Private Const GUKPD_TO_FT3PS As Double = 1.8582222291666668E-06
-    Private Const BPM_TO_FT3PS As Double = 0.09357376666666667
-    Friend Const BPH_TO_FT3PS As Double = 0.0015595627777777777
-    Private Const BPD_TO_FT3PS As Double = 6.498178240740741E-05
-    Private Const ACREFTPM_TO_FT3PS As Double = 726.0
-    Private Const ACREFTPH_TO_FT3PS As Double = 12.1
-    Private Const ACREFTPD_TO_FT3PS As Double = 0.5041666666666667
 
-    ''' <summary>
-    ''' The per-minute, per-hour and per-day constants below are the per-second factor divided by
-    ''' 60, 3600 or 86400. For example, FPPM = 0.001285942 / 60 = 2.1432e-05 and CALPM = 0.003968 /
-    ''' 60 = 6.6133e-05.
-    ''' </summary>
-    Private Const FPPM_TO_BTUPS As Double = 2.1432366666666665E-05
-    Private Const FPPH_TO_BTUPS As Double = 3.572061111111111E-07
-    Private Const FPPD_TO_BTUPS As Double = 1.4883587962962962E-08
-    Private Const KJPH_TO_BTUPS As Double = 0.00026346130555555557
-    Private Const KJPD_TO_BTUPS As Double = 1.0977554398148149E-05
-    Private Const CALPM_TO_BTUPS As Double = 6.613333333333333E-05
-    Private Const CALPH_TO_BTUPS As Double = 1.1022222222222222E-06
-    Private Const CALPD_TO_BTUPS As Double = 4.592592592592593E-08
-    Private Const KCALPM_TO_BTUPS As Double = 0.06613333333333334
-    Private Const KCALPH_TO_BTUPS As Double = 0.0011022222222222223
-    Private Const KCALPD_TO_BTUPS As Double = 4.592592592592592E-05
 
     ''' <summary>
     ''' Returns the factor that turns an enthalpy in the named units into Btu/lbm. Multiply the

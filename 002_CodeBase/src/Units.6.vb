@@ -5,13 +5,6 @@ Imports System.Math
 
 Partial Module Units
 
-#Region "Component Declarations"
-    Private Const PSF_TO_PSI As Double = 6.944444E-03   'psf (lbf/ft^2) to psi (lbf/in^2)
-    Friend Const PA_TO_PSI As Double = 1.450377E-04       ' Pascals to psi
-    Private Const DYNPCM2_TO_PSI As Double = 1.450377E-05    ' dyne/cm^2 to psi
-
-#End Region
-
 
 #Region "Units Functions"
     ''' <summary>

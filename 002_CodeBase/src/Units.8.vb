@@ -4,20 +4,6 @@ Option Explicit On
 
 Partial Module Units
 
-#Region "Units - Global Constants - Conversion Factors"
-    ''' <summary>
-    ''' 365 days * 24 hours, so leap days are not counted.
-    ''' </summary>
-    Private Const YEAR_TO_HR As Double = 8760.0#
-    Private Const GRPL_TO_LBMFT3 As Double = 0.062427965488563254
-    Private Const LBMPGAL_TO_LBMFT3 As Double = 7.480516993490453
-    Private Const LBMPIN3_TO_LBMFT3 As Double = 1728.000011059200#
-    Private Const CM2PS_TO_CSTOKE As Double = 100.0#
-    Private Const KCAL_TO_KWHR As Double = 13548.571407360001
-    Private Const MJ_TO_KWHR As Double = 3600000.0#
-    Private Const WHR_TO_KWHR As Double = 0.001
-#End Region
-
 #Region "Units - Density Conversion Routines"
     ''' <summary>
     ''' Returns the factor that takes a value in ft3/lbm to Units by multiplication. Example: 0.016

@@ -23,6 +23,31 @@ Partial Module Units
 	''' </summary>
 	Friend UnitFamily() As CUnitFamily
 
+	''' <summary>
+	''' Families 0 to NUM_UNITS, the size SetUpUnitArray gives UnitFamily.
+	''' </summary>
+	Friend Const NumUnitFamilies As Integer = NUM_UNITS + 1
+
+	''' <summary>
+	''' Families converted by their own routines in ConvertValue; the values are the family
+	''' indexes (PRESSURE_UNITS, PRESSURE_DIFF_UNITS, PRESSURE_ABS_UNITS, TEMPERATURE_UNITS).
+	''' </summary>
+	Friend Enum eFamily
+		Pressure = PRESSURE_UNITS
+		PressDrop = PRESSURE_DIFF_UNITS
+		VaporPress = PRESSURE_ABS_UNITS
+		Temperature = TEMPERATURE_UNITS
+	End Enum
+
+	''' <summary>
+	''' CUnitType.Status values: 1 for a listed unit, 2 for one marked "*" in the unit configuration.
+	''' </summary>
+	Friend Enum eUnitStatus
+		Disabled = 0
+		Enabled = 1
+		BaseUnit = 2
+	End Enum
+
 #End Region
 
 #Region " Length "
