@@ -1028,7 +1028,7 @@ Module AFTAPI
             MaxPipeIndex = MaxPipeIndex + 1
             Dim newPipeIndex = MaxPipeIndex
             ReDim Preserve PipeObj(MaxPipeIndex)
-            PipeObj(newPipeIndex) = New Pipe_Cls
+            PipeObj(newPipeIndex) = New CPipe
             PipeObj(newPipeIndex).PipeIndex = MaxPipeIndex
             PipeObj(newPipeIndex).ScenarioName = ScenarioMgr.CurrentPathName
             PipeObj(newPipeIndex).Number = PipeTag

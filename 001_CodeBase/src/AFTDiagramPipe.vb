@@ -272,7 +272,7 @@ Friend Class AFTDiagramPipe
                 If (rect.Contains(sp1) Or rect.Contains(sp2)) Then
                     Return True
                 Else
-                    If AFTDiagramGlobal.SegemntIntersectsRectangle(sp1, sp2, rect) Then
+                    If RENVEVIADiagramGlobal.SegemntIntersectsRectangle(sp1, sp2, rect) Then
                         Return True
                     End If
                 End If
@@ -814,7 +814,7 @@ Friend Class AFTDiagramPipe
 
             pp = New PointF((l.GetPoint(ind).X + l.GetPoint(ind + 1).X) / 2, (l.GetPoint(ind).Y + l.GetPoint(ind + 1).Y) / 2)
             ' The midpoint is snapped using the workspace grid, not the grid of v.
-            pp = CType(FORMWorkspace.DiagramWS.Grid, AFTViewGrid).GetIsoGridPoint(pp)
+            pp = CType(FORMWorkspace.DiagramWS.Grid, RENVEVIAViewGrid).GetIsoGridPoint(pp)
             l.InsertPoint(ind + 1, pp)
         End If
 

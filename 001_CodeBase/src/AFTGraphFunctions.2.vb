@@ -20,8 +20,8 @@ Partial Module AFTGraphFunctions
         Dim QuantityPts As Integer = Instruction.NumberOfPointsPerCurve
         ' Both restoration points are taken before anything is changed. They are copied back after
         ' the Try, which runs whether the loop finishes, is cancelled or throws.
-        Dim JctRestore As JunctionCommon = Instruction.CreatePumpRestorationPoint(PipeIndex)
-        Dim CVrestore As Dictionary(Of Integer, JunctionCommon) = Instruction.CreateControlValveRestorationPoints()
+        Dim JctRestore As CJctCommon = Instruction.CreatePumpRestorationPoint(PipeIndex)
+        Dim CVrestore As Dictionary(Of Integer, CJctCommon) = Instruction.CreateControlValveRestorationPoints()
 
         'Flags for plot series
         Dim BrownGarnerelPumpCorrectionFlag As Boolean = False

@@ -17,10 +17,10 @@ Partial Module AFTGraphFunctions
         Dim PumpCount As Integer = Instruction.NumberOfPointsPerCurve
 
         'Store pump data for restoration.
-        Dim RestoreJct As Dictionary(Of Integer, JunctionCommon) = Instruction.CreatePumpRestorationPoints
+        Dim RestoreJct As Dictionary(Of Integer, CJctCommon) = Instruction.CreatePumpRestorationPoints
 
         'Store control value data for restoration.
-        Dim RestoreControlJct As Dictionary(Of Integer, JunctionCommon) = Instruction.CreateControlValveRestorationPoints
+        Dim RestoreControlJct As Dictionary(Of Integer, CJctCommon) = Instruction.CreateControlValveRestorationPoints
 
         Dim TotalField As Single
         Dim EndFlow As Single

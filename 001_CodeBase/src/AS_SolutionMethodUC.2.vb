@@ -61,8 +61,8 @@ Partial Friend Class AS_SolutionMethodUC
     Public WithEvents CMB_PressureLimitUnits As RENVEVIAUnitComboBox
     Public WithEvents FRM_GlobalPressureLimits As System.Windows.Forms.GroupBox
     Public WithEvents TXT_LocalIterationTolerance As System.Windows.Forms.TextBox
-    Public WithEvents CMB_LocalIteration As RENVEVIAComboBox
-    Public WithEvents CMB_MatrixMethod As RENVEVIAComboBox
+    Public WithEvents CMB_LocalIteration As AFTComboBox
+    Public WithEvents CMB_MatrixMethod As AFTComboBox
     Public WithEvents CHK_KeepHistory As System.Windows.Forms.CheckBox
     Public WithEvents TXT_ResistanceRelaxation As System.Windows.Forms.TextBox
     Public WithEvents CHK_UseAutoRelax As System.Windows.Forms.CheckBox
@@ -89,7 +89,7 @@ Partial Friend Class AS_SolutionMethodUC
     Public WithEvents TXT_NumSegments As System.Windows.Forms.TextBox
     Public WithEvents OPT_Recommended As System.Windows.Forms.RadioButton
     Public WithEvents OPT_UserSpecified As System.Windows.Forms.RadioButton
-    Public WithEvents CMB_MethodType As RENVEVIAComboBox
+    Public WithEvents CMB_MethodType As AFTComboBox
 
     Private Sub SolutionControlForm_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         Dim KeyCode As Integer = eventArgs.KeyCode
@@ -134,10 +134,10 @@ Partial Friend Class AS_SolutionMethodUC
             ' Three matrix methods, 0 to 2, each stored with its index as value; 0 is the default
             ' until the stored value is loaded.
             For i As Integer = 0 To 2
-                .RENVEVIAListAdd(GetMatrixMethodText(i), i)
+                .AFTListAdd(GetMatrixMethodText(i), i)
             Next
             .BindEnd()
-            .SelectedIndex = .RENVEVIAListGetIndex(0)
+            .SelectedIndex = .AFTListGetIndex(0)
         End With
         ' Retry counts 0 to 10 in steps of 1, with 3 as the default.
         CommonControls.FillComboNumbersValue(CMB_LocalIteration, 0, 10, 1, "", True)
@@ -184,7 +184,7 @@ Partial Friend Class AS_SolutionMethodUC
 
         ' The app name without that word, trimmed, then "&Defaults"; the ampersand makes D the
         ' access key.
-        BTN_AdvDefaults.Text = RENVEVIAAppName.Replace("RENVEVIA", "").Trim & " &Defaults"
+        BTN_AdvDefaults.Text = AFTAppName.Replace("RENVEVIA", "").Trim & " &Defaults"
 
         Me.Visible = True
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
@@ -454,7 +454,7 @@ Partial Friend Class AS_SolutionMethodUC
             End If
             CHK_KeepHistory.CheckState = .KeepHistory
             ' The stored matrix method replaces the default 0 picked during Load.
-            CMB_MatrixMethod.SelectedIndex = CMB_MatrixMethod.RENVEVIAListGetIndex(.MatrixMethod)
+            CMB_MatrixMethod.SelectedIndex = CMB_MatrixMethod.AFTListGetIndex(.MatrixMethod)
             ' Zero or negative leaves the auto detect box unchanged.
             If .MaxIterBetweenFlowChangeLowering > 0 Then TXT_AutoDetect.Text = ToSTR(.MaxIterBetweenFlowChangeLowering)
 

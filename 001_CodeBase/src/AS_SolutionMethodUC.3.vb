@@ -48,8 +48,8 @@ Partial Friend Class AS_SolutionMethodUC
   Public WithEvents TXT_MinimumPressureLimit As System.Windows.Forms.TextBox
   Public WithEvents CMB_PressureLimitUnits As CodeBase.RENVEVIAUnitComboBox
   Public WithEvents TXT_LocalIterationTolerance As System.Windows.Forms.TextBox
-  Public WithEvents CMB_LocalIteration As CodeBase.RENVEVIAComboBox
-  Public WithEvents CMB_MatrixMethod As CodeBase.RENVEVIAComboBox
+  Public WithEvents CMB_LocalIteration As CodeBase.AFTComboBox
+  Public WithEvents CMB_MatrixMethod As CodeBase.AFTComboBox
   Public WithEvents CHK_KeepHistory As System.Windows.Forms.CheckBox
   Public WithEvents TXT_ResistanceRelaxation As System.Windows.Forms.TextBox
   Public WithEvents CHK_UseAutoRelax As System.Windows.Forms.CheckBox
@@ -349,7 +349,7 @@ Partial Friend Class AS_SolutionMethodUC
 
       .KeepHistory = CHK_KeepHistory.CheckState
 
-      .MatrixMethod = CMB_MatrixMethod.RENVEVIAListSelectedValue
+      .MatrixMethod = CMB_MatrixMethod.AFTListSelectedValue
 
       ' An empty box stores 0 instead of passing empty text to the conversion.
       If Not String.IsNullOrEmpty(TXT_AutoDetect.Text) Then

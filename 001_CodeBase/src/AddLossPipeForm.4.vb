@@ -150,11 +150,11 @@ Partial Friend Class AddLossPipeForm
         Dim Ans As Integer
         ' When the summary list is empty and no additional loss was typed there is nothing to
         ' clear, so no prompt is shown.
-        If LST_Summary.RENVEVIAList.Count = 0 And Len(TXT_AdditionalLoss.Text) = 0 Then
+        If LST_Summary.AFTList.Count = 0 And Len(TXT_AdditionalLoss.Text) = 0 Then
             'Do Nothing
         Else
             Msg = "Are you sure you want to clear all loss information?"
-            Ans = MsgBox(Msg, MsgBoxStyle.YesNo Or MsgBoxStyle.Question, RENVEVIAAppName)
+            Ans = MsgBox(Msg, MsgBoxStyle.YesNo Or MsgBoxStyle.Question, AFTAppName)
             ' Only a Yes answer reaches ClearPreviousLists.
             If Ans = MsgBoxResult.No Then Exit Sub
             ClearPreviousLists()
@@ -176,7 +176,7 @@ Partial Friend Class AddLossPipeForm
         'multiple selections in one category (bends,Others,etc.)
         'Also delete corresponding items from the appropriate LST_PipeLosses list
 
-        ItemNo = LST_Summary.RENVEVIAListSelectedValue()
+        ItemNo = LST_Summary.AFTListSelectedValue()
 
         Dim Ndx2 As Integer
         ' Additional losses carry tags counted up from ACStartTag, so any value below -9000 is one
@@ -187,7 +187,7 @@ Partial Friend Class AddLossPipeForm
             Ndx2 = ItemNo - ACStartTag
             ' The tag is a 1-based position in LST_PipeLosses counted from ACStartTag. For
             ' example, -9997 minus -9999 gives 2, which removes list index 1.
-            LST_PipeLosses.RENVEVIAList.RemoveAt(Ndx2 - 1)
+            LST_PipeLosses.AFTList.RemoveAt(Ndx2 - 1)
             ' Slot 0 of the totals and counts belongs to LST_PipeLosses, so it is rebuilt from
             ' that list right after the removal. The other slots are left as they are.
             CalcTotalKInList(LST_PipeLosses, LBL_TotalK_AreaChanges, mvarTotalCatK(0), mvarCatCount(0))
@@ -335,7 +335,7 @@ Partial Friend Class AddLossPipeForm
 
     End Function
 
-    Private Sub CalcTotalKInList(ByRef List1 As RENVEVIAListBox, ByRef Label1 As System.Windows.Forms.Label, ByRef TempTotal As Single, ByRef LocalCount As Integer)
+    Private Sub CalcTotalKInList(ByRef List1 As AFTListBox, ByRef Label1 As System.Windows.Forms.Label, ByRef TempTotal As Single, ByRef LocalCount As Integer)
 
         Dim TotalK As Single
         Dim Ndx As Integer

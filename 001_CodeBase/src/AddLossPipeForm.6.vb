@@ -33,7 +33,7 @@ Partial Friend Class AddLossPipeForm
         If GlobalMod.EXE_Mode Then On Error Resume Next
 
         With LST_Summary
-            ' Every RENVEVIAListAdd call below sits between BindStart and BindEnd, so BindEnd must
+            ' Every AFTListAdd call below sits between BindStart and BindEnd, so BindEnd must
             ' stay after the special-loss block.
             .BindStart()
             ' Groups appear in enum order from addlossCatElbow up to 7, not in the order of the
@@ -43,12 +43,12 @@ Partial Friend Class AddLossPipeForm
                 ' grid has rows.
                 If mvarCatCount(k) > 0 Then
                     'Create a Header for this particular Additional Loss Category
-                    If .RENVEVIAList.Count > 0 Then
-                        .RENVEVIAListAdd("", -1)
+                    If .AFTList.Count > 0 Then
+                        .AFTListAdd("", -1)
                     End If
                     ' The header tag is the negated category value, which keeps headers apart from
                     ' item rows and from the -1 separator.
-                    .RENVEVIAListAdd(CommonStrings.ToUpperRENVEVIA(COMPDATA.AddLossMgr.GetAddLossCatText(k, 0)), -k)
+                    .AFTListAdd(CommonStrings.ToUpperAFT(COMPDATA.AddLossMgr.GetAddLossCatText(k, 0)), -k)
                     Select Case k
                         ' Every branch below reads the same grid layout. Row 0 is skipped, column
                         ' 1 holds the quantity and column 2 holds the loss factor in its cell
@@ -89,7 +89,7 @@ Partial Friend Class AddLossPipeForm
                                         CATHead = CATHead & vbTab & GRD_AddLoss_CheckValves.TextMatrix(i, 1)
                                         ' The four leading spaces indent item rows under their
                                         ' category header.
-                                        .RENVEVIAListAdd("    " & CATHead, ListIndex)
+                                        .AFTListAdd("    " & CATHead, ListIndex)
                                         ' Only the check valve, bend and valve branches test for
                                         ' the Darby 3K source. Items listed under the other
                                         ' categories never turn the note on.
@@ -120,7 +120,7 @@ Partial Friend Class AddLossPipeForm
                                             CATHead = CATHead & vbTab & Format(CDbl(GRD_AddLoss_Bends.Cell(CellPropertySettings.flexcpData, i, 2)), "###0.00")
                                         End If
                                         CATHead = CATHead & vbTab & GRD_AddLoss_Bends.TextMatrix(i, 1)
-                                        .RENVEVIAListAdd("    " & CATHead, ListIndex)
+                                        .AFTListAdd("    " & CATHead, ListIndex)
                                         If COMPDATA.AddLossMgr.AddLossItem(ListIndex).Source = addlossSourceEnum.addlossSourceDarby3K Then
                                             IsDynamicLossIncluded = True
                                         End If
@@ -149,7 +149,7 @@ Partial Friend Class AddLossPipeForm
                                             CATHead = CATHead & vbTab & Format(CDbl(GRD_AddLoss_EntranceExits.Cell(CellPropertySettings.flexcpData, i, 2)), "###0.00")
                                         End If
                                         CATHead = CATHead & vbTab & GRD_AddLoss_EntranceExits.TextMatrix(i, 1)
-                                        .RENVEVIAListAdd("    " & CATHead, ListIndex)
+                                        .AFTListAdd("    " & CATHead, ListIndex)
                                     End If
                                 End If
                             Next
@@ -175,7 +175,7 @@ Partial Friend Class AddLossPipeForm
                                             CATHead = CATHead & vbTab & Format(CDbl(GRD_AddLoss_Flanges.Cell(CellPropertySettings.flexcpData, i, 2)), "###0.00")
                                         End If
                                         CATHead = CATHead & vbTab & GRD_AddLoss_Flanges.TextMatrix(i, 1)
-                                        .RENVEVIAListAdd("    " & CATHead, ListIndex)
+                                        .AFTListAdd("    " & CATHead, ListIndex)
                                     End If
                                 End If
                             Next
@@ -199,7 +199,7 @@ Partial Friend Class AddLossPipeForm
                                             CATHead = CATHead & vbTab & Format(CDbl(GRD_AddLoss_Orifices.Cell(CellPropertySettings.flexcpData, i, 2)), "###0.00")
                                         End If
                                         CATHead = CATHead & vbTab & GRD_AddLoss_Orifices.TextMatrix(i, 1)
-                                        .RENVEVIAListAdd("    " & CATHead, ListIndex)
+                                        .AFTListAdd("    " & CATHead, ListIndex)
                                     End If
                                 End If
                             Next
@@ -223,7 +223,7 @@ Partial Friend Class AddLossPipeForm
                                             CATHead = CATHead & vbTab & Format(CDbl(GRD_AddLoss_Others.Cell(CellPropertySettings.flexcpData, i, 2)), "###0.00")
                                         End If
                                         CATHead = CATHead & vbTab & GRD_AddLoss_Others.TextMatrix(i, 1)
-                                        .RENVEVIAListAdd("    " & CATHead, ListIndex)
+                                        .AFTListAdd("    " & CATHead, ListIndex)
                                     End If
                                 End If
                             Next
@@ -247,7 +247,7 @@ Partial Friend Class AddLossPipeForm
                                             CATHead = CATHead & vbTab & Format(CDbl(GRD_AddLoss_Valves.Cell(CellPropertySettings.flexcpData, i, 2)), "###0.00")
                                         End If
                                         CATHead = CATHead & vbTab & GRD_AddLoss_Valves.TextMatrix(i, 1)
-                                        .RENVEVIAListAdd("    " & CATHead, ListIndex)
+                                        .AFTListAdd("    " & CATHead, ListIndex)
                                         If COMPDATA.AddLossMgr.AddLossItem(ListIndex).Source = addlossSourceEnum.addlossSourceDarby3K Then
                                             IsDynamicLossIncluded = True
                                         End If
@@ -261,15 +261,15 @@ Partial Friend Class AddLossPipeForm
             ' the special total is positive, so a list with entries but a zero total shows
             ' nothing.
             If mvarTotalCatK(0) > 0! Then
-                If .RENVEVIAList.Count > 0 Then
-                    .RENVEVIAListAdd("", -1)
+                If .AFTList.Count > 0 Then
+                    .AFTListAdd("", -1)
                 End If
                 ' This header passes 1 as the second argument to GetAddLossCatText, where the
                 ' category headers pass 0.
-                .RENVEVIAListAdd(CommonStrings.ToUpperRENVEVIA(COMPDATA.AddLossMgr.GetAddLossCatText(addlossCatEnum.addlossCatSpecial, 1)), ACStartTag)
+                .AFTListAdd(CommonStrings.ToUpperAFT(COMPDATA.AddLossMgr.GetAddLossCatText(addlossCatEnum.addlossCatSpecial, 1)), ACStartTag)
                 'UPGRADE_WARNING: Couldn't resolve default property of object LST_PipeLosses.ListCount. Click for more: 'ms-help://MS.VSCC.2003/commoner/redir/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
                 For i = 0 To LST_PipeLosses.Items.Count - 1
-                    .RENVEVIAListAdd("    " & LST_PipeLosses.RENVEVIAList(i).Name, ACStartTag + i + 1)
+                    .AFTListAdd("    " & LST_PipeLosses.AFTList(i).Name, ACStartTag + i + 1)
                 Next i
             End If
             .BindEnd()

@@ -72,16 +72,16 @@ Partial Public Class AdvOptCtrl
             With CMB_GradientMethod
                 .BindStart()
                 For i = -1 To 0
-                    .RENVEVIAListAdd(GetDerivativeMethodText(i, False), i)
+                    .AFTListAdd(GetDerivativeMethodText(i, False), i)
                 Next i
                 .BindEnd()
                 ' Only a stored IGRAD of exactly 0 selects the 0 entry. Any other value, including
                 ' positive ones, selects the -1 entry. Save writes the SelectedValue back
                 ' unchanged.
                 If NearLong(OptimizationData.DOTCtrlData(DOTCtrlEnum.DOTCtrlIGRAD).ParamVal, True) = 0 Then
-                    .SelectedIndex = .RENVEVIAListGetIndex(0)
+                    .SelectedIndex = .AFTListGetIndex(0)
                 Else
-                    .SelectedIndex = .RENVEVIAListGetIndex(-1)
+                    .SelectedIndex = .AFTListGetIndex(-1)
                 End If
                 CMB_GradientMethod.Tag = DOTCtrlEnum.DOTCtrlIGRAD
             End With
@@ -196,8 +196,8 @@ Partial Public Class AdvOptCtrl
         End If
         With CMB_DebugSeparator
             .BindStart()
-            .RENVEVIAListAdd("Tab Separated", FileSeparatorEnum.TabSeparated)
-            .RENVEVIAListAdd("Comma Separated", FileSeparatorEnum.CommaSeparated)
+            .AFTListAdd("Tab Separated", FileSeparatorEnum.TabSeparated)
+            .AFTListAdd("Comma Separated", FileSeparatorEnum.CommaSeparated)
             .BindEnd()
             ' Index 0 is the default so the combo has a selection even when debug output is off.
             .SelectedIndex = 0
@@ -206,7 +206,7 @@ Partial Public Class AdvOptCtrl
             CHK_TextDebug.Checked = True
             ' OPTDEBUG is stored as the separator's list value plus 1, so 0 can mean no debug
             ' file. Subtracting 1 here gets back the list value; the save path adds it again.
-            CMB_DebugSeparator.SelectedIndex = CMB_DebugSeparator.RENVEVIAListGetIndex(NearLong(OptimizationData.DOTCtrlData(DOTCtrlEnum.DOTCtrlOPTDEBUG).ParamVal, True) - 1)
+            CMB_DebugSeparator.SelectedIndex = CMB_DebugSeparator.AFTListGetIndex(NearLong(OptimizationData.DOTCtrlData(DOTCtrlEnum.DOTCtrlOPTDEBUG).ParamVal, True) - 1)
         Else
             CHK_TextDebug.Checked = False
         End If

@@ -17,7 +17,7 @@ Partial Public Class AdvOptCtrl
     Public WithEvents TAB_Specs As C1.Win.C1Command.C1DockingTab
     Public WithEvents TAB_GradientMethodControl As C1.Win.C1Command.C1DockingTabPage
     Public WithEvents _FRM_TabFolder_0 As System.Windows.Forms.Panel
-    Public WithEvents CMB_DiscretesAroundPenalty As RENVEVIAComboBox
+    Public WithEvents CMB_DiscretesAroundPenalty As AFTComboBox
     Public WithEvents TXT_PenaltyParameterMultiplier As System.Windows.Forms.TextBox
     Public WithEvents TXT_InitialPenaltyMultiplier As System.Windows.Forms.TextBox
     Public WithEvents TXT_MaxBranchAndBoundDesignVars As System.Windows.Forms.TextBox
@@ -43,12 +43,12 @@ Partial Public Class AdvOptCtrl
     Friend WithEvents OPT_GAPopulation1 As System.Windows.Forms.RadioButton
     Friend WithEvents OPT_GAPopulation0 As System.Windows.Forms.RadioButton
     Public WithEvents TXT_GAPopulation As System.Windows.Forms.TextBox
-    Public WithEvents CMB_GANumDiscreteAboveOptimum As RENVEVIAComboBox
+    Public WithEvents CMB_GANumDiscreteAboveOptimum As AFTComboBox
     Public WithEvents TXT_GAPopulationMultiplier As System.Windows.Forms.TextBox
     Public WithEvents TXT_ActiveConstraintTol As System.Windows.Forms.TextBox
     Public WithEvents TXT_ViolatedConstraintTol As System.Windows.Forms.TextBox
-    Public WithEvents CMB_DebugSeparator As RENVEVIAComboBox
-    Public WithEvents CMB_IPRINT As RENVEVIAComboBox
+    Public WithEvents CMB_DebugSeparator As AFTComboBox
+    Public WithEvents CMB_IPRINT As AFTComboBox
     Public WithEvents LBL_Description As System.Windows.Forms.Label
     Friend WithEvents CHK_TextDebug As System.Windows.Forms.CheckBox
     Friend WithEvents CHK_IPRINT As System.Windows.Forms.CheckBox

@@ -23,8 +23,8 @@ Partial Class AnnotationForm
     Public WithEvents CHK_ShowText As System.Windows.Forms.CheckBox
     Public WithEvents TAB_Text As C1.Win.C1Command.C1DockingTabPage
     Public WithEvents CHK_ShowTextBox As System.Windows.Forms.CheckBox
-    Public WithEvents CMB_BorderStyle As Global.CodeBase.RENVEVIAComboBox
-    Public WithEvents CMB_Shape As Global.CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_BorderStyle As Global.CodeBase.AFTComboBox
+    Public WithEvents CMB_Shape As Global.CodeBase.AFTComboBox
     Public WithEvents BTN_SelectColor_Fill As System.Windows.Forms.Button
     Public WithEvents BTN_SelectColor_Border As System.Windows.Forms.Button
     Public WithEvents LBL_Radius As System.Windows.Forms.Label
@@ -35,7 +35,7 @@ Partial Class AnnotationForm
     Public WithEvents CHK_StartArrow As System.Windows.Forms.CheckBox
     Public WithEvents CHK_EndArrow As System.Windows.Forms.CheckBox
     Public WithEvents BTN_SelectColor_Line As System.Windows.Forms.Button
-    Public WithEvents CMB_LineStyle As Global.CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_LineStyle As Global.CodeBase.AFTComboBox
     Public WithEvents LBL_ArrowSize As System.Windows.Forms.Label
     Public WithEvents LBL_LineColor As System.Windows.Forms.Label
     Public WithEvents LBL_LineStyle As System.Windows.Forms.Label
@@ -43,8 +43,8 @@ Partial Class AnnotationForm
     Public WithEvents FRM_Line As System.Windows.Forms.GroupBox
     Public WithEvents _FRM_TabFolder_2 As System.Windows.Forms.Panel
     Public WithEvents TAB_LinesArrows As C1.Win.C1Command.C1DockingTabPage
-    Public WithEvents CMB_AnchorPipe As Global.CodeBase.RENVEVIAComboBox
-    Public WithEvents CMB_AnchorJct As Global.CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_AnchorPipe As Global.CodeBase.AFTComboBox
+    Public WithEvents CMB_AnchorJct As Global.CodeBase.AFTComboBox
     Public WithEvents OPT_AnchorTo_Workspace As System.Windows.Forms.RadioButton
     Public WithEvents OPT_AnchorTo_Pipe As System.Windows.Forms.RadioButton
     Public WithEvents OPT_AnchorTo_Junction As System.Windows.Forms.RadioButton
@@ -55,7 +55,7 @@ Partial Class AnnotationForm
     Public WithEvents CHK_ShowOnVR As System.Windows.Forms.CheckBox
     Public WithEvents OPT_ShowOnlyIn_All As System.Windows.Forms.RadioButton
     Public WithEvents OPT_ShowOnlyIn_Current As System.Windows.Forms.RadioButton
-    Public WithEvents LST_ShowInScenario As RENVEVIACheckedListBox
+    Public WithEvents LST_ShowInScenario As AFTCheckedListBox
     Public WithEvents _FRM_TabFolder_4 As System.Windows.Forms.Panel
     Public WithEvents TAB_ScenarioOptions As C1.Win.C1Command.C1DockingTabPage
     Public WithEvents TAB_Specs As C1.Win.C1Command.C1DockingTab
@@ -80,10 +80,10 @@ Partial Class AnnotationForm
     Me.tbWidth = New System.Windows.Forms.TrackBar()
     Me.BTN_SelectColor_Border = New System.Windows.Forms.Button()
     Me.BTN_SelectColor_Fill = New System.Windows.Forms.Button()
-    Me.CMB_BorderStyle = New Global.CodeBase.RENVEVIAComboBox()
+    Me.CMB_BorderStyle = New Global.CodeBase.AFTComboBox()
     Me.LBL_Radius = New System.Windows.Forms.Label()
     Me.LBL_BorderStyle = New System.Windows.Forms.Label()
-    Me.CMB_Shape = New Global.CodeBase.RENVEVIAComboBox()
+    Me.CMB_Shape = New Global.CodeBase.AFTComboBox()
     Me.LBL_BorderThick = New System.Windows.Forms.Label()
     Me.LBL_Shape = New System.Windows.Forms.Label()
     Me.Label1 = New System.Windows.Forms.Label()
@@ -112,7 +112,7 @@ Partial Class AnnotationForm
     Me.CHK_StartArrow = New System.Windows.Forms.CheckBox()
     Me.CHK_EndArrow = New System.Windows.Forms.CheckBox()
     Me.BTN_SelectColor_Line = New System.Windows.Forms.Button()
-    Me.CMB_LineStyle = New Global.CodeBase.RENVEVIAComboBox()
+    Me.CMB_LineStyle = New Global.CodeBase.AFTComboBox()
     Me.LBL_ArrowSize = New System.Windows.Forms.Label()
     Me.LBL_LineColor = New System.Windows.Forms.Label()
     Me.LBL_LineStyle = New System.Windows.Forms.Label()
@@ -123,9 +123,9 @@ Partial Class AnnotationForm
     Me.rbOrderBottom = New System.Windows.Forms.RadioButton()
     Me.Label5 = New System.Windows.Forms.Label()
     Me._FRM_TabFolder_3 = New System.Windows.Forms.GroupBox()
-    Me.CMB_AnchorPipe = New Global.CodeBase.RENVEVIAComboBox()
+    Me.CMB_AnchorPipe = New Global.CodeBase.AFTComboBox()
     Me.OPT_AnchorTo_Workspace = New System.Windows.Forms.RadioButton()
-    Me.CMB_AnchorJct = New Global.CodeBase.RENVEVIAComboBox()
+    Me.CMB_AnchorJct = New Global.CodeBase.AFTComboBox()
     Me.OPT_AnchorTo_Junction = New System.Windows.Forms.RadioButton()
     Me.OPT_AnchorTo_Pipe = New System.Windows.Forms.RadioButton()
     Me.TAB_ScenarioOptions = New C1.Win.C1Command.C1DockingTabPage()
@@ -136,7 +136,7 @@ Partial Class AnnotationForm
     Me.CHK_ShowOnVR = New System.Windows.Forms.CheckBox()
     Me.OPT_ShowOnlyIn_All = New System.Windows.Forms.RadioButton()
     Me.OPT_ShowOnlyIn_Current = New System.Windows.Forms.RadioButton()
-    Me.LST_ShowInScenario = New Global.CodeBase.RENVEVIACheckedListBox()
+    Me.LST_ShowInScenario = New Global.CodeBase.AFTCheckedListBox()
     Me.groupbox1 = New System.Windows.Forms.GroupBox()
     Me.DiagramAn = New Global.CodeBase.RENVEVIADiagram()
     Me.Label2 = New System.Windows.Forms.Label()

@@ -15,7 +15,7 @@ Friend Class AnnotationForm
   ''' The annotation on the diagram. OK copies its position and size, so it must be set before OK
   ''' outside global edit.
   ''' </summary>
-  Public CurrentGoAnnotation As RENVEVIADiagramAnnotation
+  Public CurrentGoAnnotation As AFTDiagramAnnotation
   ''' <summary>
   ''' Used as the form key for scenarios and image indexes, and compared with OwnerForm values 1 and
   ''' 2.
@@ -36,7 +36,7 @@ Friend Class AnnotationForm
   ''' <summary>
   ''' The preview object, replaced by a copy each time LoadObjData runs.
   ''' </summary>
-  Private GoAnnot As New RENVEVIADiagramAnnotation
+  Private GoAnnot As New AFTDiagramAnnotation
   Private mvarFormUsageType As formusageEnum
   Private mvarEditAnnotList As CDynArray
   Public TempAnnotation As CAnnotation
@@ -53,7 +53,7 @@ Friend Class AnnotationForm
   ''' </summary>
   Private Sub GlobalAnnotEdit()
     'Make a copy of the annotation
-    TempAnnotation = New CAnnotation(New RENVEVIADiagramAnnotation)
+    TempAnnotation = New CAnnotation(New AFTDiagramAnnotation)
     TransferAnnotationData(TempAnnotation, True)
 
     Dim CopyAnnotForm As New PipeSameAsForm
@@ -85,11 +85,11 @@ Friend Class AnnotationForm
       Case 1
         OPT_AnchorTo_Junction.Checked = True
         FlexIndex = WORKMOD.JctIndexFromTag(.AnchorObjTag)
-        CMB_AnchorJct.SelectedIndex = CMB_AnchorJct.RENVEVIAListGetIndex(FlexIndex)
+        CMB_AnchorJct.SelectedIndex = CMB_AnchorJct.AFTListGetIndex(FlexIndex)
       Case 2
         OPT_AnchorTo_Pipe.Checked = True
         FlexIndex = WORKMOD.PipeIndexFromTag(.AnchorObjTag)
-        CMB_AnchorPipe.SelectedIndex = CMB_AnchorPipe.RENVEVIAListGetIndex(FlexIndex)
+        CMB_AnchorPipe.SelectedIndex = CMB_AnchorPipe.AFTListGetIndex(FlexIndex)
       Case Else
         OPT_AnchorTo_Workspace.Checked = True
       End Select
@@ -101,14 +101,14 @@ Friend Class AnnotationForm
         OPT_ShowOnlyIn_All.Checked = True
       Else
         OPT_ShowOnlyIn_These.Checked = True
-        For FlexIndex = 0 To (LST_ShowInScenario.RENVEVIAList.Count - 1)
-          If .Scenario(ParentFormType, LST_ShowInScenario.RENVEVIAList.Item(FlexIndex).Name) Then
+        For FlexIndex = 0 To (LST_ShowInScenario.AFTList.Count - 1)
+          If .Scenario(ParentFormType, LST_ShowInScenario.AFTList.Item(FlexIndex).Name) Then
             LST_ShowInScenario.SetItemChecked(FlexIndex, True)
           End If
         Next FlexIndex
         If LST_ShowInScenario.CheckedItems.Count = 1 Then
           'Added the current to the list
-          If LST_ShowInScenario.RENVEVIAListItemDataIsChecked(ScenarioMgr.CurrentPathName) Then
+          If LST_ShowInScenario.AFTListItemDataIsChecked(ScenarioMgr.CurrentPathName) Then
             ' One checked item that is the current scenario is shown as the Current option, not as
             ' a list of one.
             OPT_ShowOnlyIn_Current.Checked = True
@@ -127,10 +127,10 @@ Friend Class AnnotationForm
       CHK_ShowTextBox.Checked = (.ShowTextBox <> 0)
 
       ' TextBox Shape
-      CMB_Shape.SelectedIndex = CMB_Shape.RENVEVIAListGetIndex(.Shape)
+      CMB_Shape.SelectedIndex = CMB_Shape.AFTListGetIndex(.Shape)
 
       ' Border Style
-      CMB_BorderStyle.SelectedIndex = CMB_BorderStyle.RENVEVIAListGetIndex(CInt(.BorderStyle))
+      CMB_BorderStyle.SelectedIndex = CMB_BorderStyle.AFTListGetIndex(CInt(.BorderStyle))
 
       'Border Thickness
       tbWidth.Value = CInt(.BorderThickness)
@@ -146,7 +146,7 @@ Friend Class AnnotationForm
       CHK_ShowLine.Checked = (.ShowLine <> 0)
 
       ' Line Style
-      CMB_LineStyle.SelectedIndex = CMB_LineStyle.RENVEVIAListGetIndex(.LineStyle)
+      CMB_LineStyle.SelectedIndex = CMB_LineStyle.AFTListGetIndex(.LineStyle)
 
       ' Line Thickness
       tbLineThick.Value = .LineThickness
@@ -169,7 +169,7 @@ Friend Class AnnotationForm
 
       ' The preview edits a copy, so nothing on the real diagram changes until OK. The line is
       ' copied and assigned on its own, so the SetPoint calls below act on GoAnnot's line.
-      GoAnnot = CType(.GoAnnotation.Copy(), RENVEVIADiagramAnnotation)
+      GoAnnot = CType(.GoAnnotation.Copy(), AFTDiagramAnnotation)
       GoAnnot.Line = CType(.GoAnnotation.Line.Copy(), RENVEVIADiagramAnnotationLine)
 
       ' The preview box sits at (32,32) with size 256x160, so its bottom-centre is (32+256/2,
@@ -240,31 +240,31 @@ Friend Class AnnotationForm
 
     With CMB_LineStyle
       .BindStart()
-      .RENVEVIAListAdd("Solid", 0)
-      .RENVEVIAListAdd("Dash", 1)
-      .RENVEVIAListAdd("Dot", 2)
-      .RENVEVIAListAdd("Dash-Dot", 3)
-      .RENVEVIAListAdd("Dash-Dot-Dot", 4)
+      .AFTListAdd("Solid", 0)
+      .AFTListAdd("Dash", 1)
+      .AFTListAdd("Dot", 2)
+      .AFTListAdd("Dash-Dot", 3)
+      .AFTListAdd("Dash-Dot-Dot", 4)
       .BindEnd()
       .SelectedIndex = 0
     End With
     With CMB_BorderStyle
       .BindStart()
-      .RENVEVIAListAdd("Solid", 0)
-      .RENVEVIAListAdd("Dash", 1)
-      .RENVEVIAListAdd("Dot", 2)
-      .RENVEVIAListAdd("Dash-Dot", 3)
-      .RENVEVIAListAdd("Dash-Dot-Dot", 4)
+      .AFTListAdd("Solid", 0)
+      .AFTListAdd("Dash", 1)
+      .AFTListAdd("Dot", 2)
+      .AFTListAdd("Dash-Dot", 3)
+      .AFTListAdd("Dash-Dot-Dot", 4)
       .BindEnd()
       .SelectedIndex = 0
     End With
 
     With CMB_Shape
       .BindStart()
-      .RENVEVIAList.Clear()
-      .RENVEVIAListAdd("Rectangle", 0)
-      .RENVEVIAListAdd("Ellipse", 1)
-      .RENVEVIAListAdd("Rounded Rectangle", 2)
+      .AFTList.Clear()
+      .AFTListAdd("Rectangle", 0)
+      .AFTListAdd("Ellipse", 1)
+      .AFTListAdd("Rounded Rectangle", 2)
       .BindEnd()
       .SelectedIndex = 0
     End With
@@ -284,7 +284,7 @@ Friend Class AnnotationForm
 
     ' In manager use, ObjIndex 0 means a global edit of several annotations.
     If ObjIndex = 0 Then
-      TempAnnotObj = New CAnnotation(New RENVEVIADiagramAnnotation)
+      TempAnnotObj = New CAnnotation(New AFTDiagramAnnotation)
       MyBase.Text = "Global Annotation Edit"
       mvarFormUsageType = formusageEnum.formUsageGlobalEdit
       mvarEditAnnotList = New CDynArray
@@ -362,10 +362,10 @@ Friend Class AnnotationForm
     ElseIf NewAnotObj.AnchorType = 1 And CMB_AnchorJct.SelectedIndex >= 0 Then
       ' The combo value is an index into JctObj, but the Number is what gets stored. LoadObjData
       ' maps it back with JctIndexFromTag.
-      AnchorIndex = CMB_AnchorJct.RENVEVIAListSelectedValue
+      AnchorIndex = CMB_AnchorJct.AFTListSelectedValue
       NewAnotObj.AnchorObjTag = JctObj(AnchorIndex).Number
     ElseIf NewAnotObj.AnchorType = 2 And CMB_AnchorPipe.SelectedIndex >= 0 Then
-      AnchorIndex = CMB_AnchorPipe.RENVEVIAListSelectedValue
+      AnchorIndex = CMB_AnchorPipe.AFTListSelectedValue
       NewAnotObj.AnchorObjTag = PipeObj(AnchorIndex).Number
     Else
       'if the selected anchor item is removed make sure every thing is back to default
@@ -432,7 +432,7 @@ Friend Class AnnotationForm
         NewAnotObj.ClearAllScenarios()
         For FormIndex = 0 To LST_ShowInScenario.Items.Count - 1
           If LST_ShowInScenario.GetItemChecked(FormIndex) = True Then
-            NewAnotObj.AddScenario(LST_ShowInScenario.RENVEVIAList.Item(FormIndex).Name)
+            NewAnotObj.AddScenario(LST_ShowInScenario.AFTList.Item(FormIndex).Name)
           End If
         Next FormIndex
       End If
@@ -460,11 +460,11 @@ Friend Class AnnotationForm
 
     DataString = "Setting current annotation style as the default will erase all previous user default settings."
     DataString = DataString & " Are you sure you want to change the annotation user defaults?"
-    Response = MsgBox(DataString, MsgBoxStyle.YesNo + MsgBoxStyle.Question, RENVEVIAAppName)
+    Response = MsgBox(DataString, MsgBoxStyle.YesNo + MsgBoxStyle.Question, AFTAppName)
     If Response = MsgBoxResult.Yes Then
       System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
 
-      TempAnnotObj = New CAnnotation(New RENVEVIADiagramAnnotation)
+      TempAnnotObj = New CAnnotation(New AFTDiagramAnnotation)
       TransferAnnotationData(TempAnnotObj, True)
 
       ' BuildData's string is read back by ParseData when the user default is applied.
@@ -491,7 +491,7 @@ Friend Class AnnotationForm
 
     iniString = Read_INI_AnnotDefault()
 
-    TempAnnotObj = New CAnnotation(New RENVEVIADiagramAnnotation)
+    TempAnnotObj = New CAnnotation(New AFTDiagramAnnotation)
     ' Loading the default replaces the preview object with a copy of the default annotation.
     TempAnnotObj.ParseData(iniString, appNumbers.appNumberCurrent, 0)
     LoadObjData(TempAnnotObj)
@@ -543,7 +543,7 @@ Friend Class AnnotationForm
 
     ' At least one of border, text or line must be shown, or the annotation would draw nothing.
     If CHK_ShowTextBox.CheckState = CheckState.Unchecked And CHK_ShowText.CheckState = CheckState.Unchecked And CHK_ShowLine.CheckState = CheckState.Unchecked Then
-      MsgBox("Please select a text box, text or a line to show.", MsgBoxStyle.Exclamation, RENVEVIAAppName)
+      MsgBox("Please select a text box, text or a line to show.", MsgBoxStyle.Exclamation, AFTAppName)
       Return
     End If
 
@@ -673,7 +673,7 @@ Friend Class AnnotationForm
       lblRad.Enabled = False
     Else
       ' Only Rounded Rectangle (value 2) uses the corner radius.
-      If CMB_Shape.RENVEVIAListSelectedValue = 2 Then
+      If CMB_Shape.AFTListSelectedValue = 2 Then
         tbRad.Enabled = True
         lblRad.Enabled = True
       Else
@@ -688,7 +688,7 @@ Friend Class AnnotationForm
   ''' <summary>
   ''' Only loads the form. Unlike ShowManagerAnnotation, this does not show the dialog.
   ''' </summary>
-  Public Sub ShowAnnotation(ByVal Diagram As RENVEVIADiagram, ByVal Annot As RENVEVIADiagramAnnotation)
+  Public Sub ShowAnnotation(ByVal Diagram As RENVEVIADiagram, ByVal Annot As AFTDiagramAnnotation)
     Dim TempAnnotObj As CAnnotation
 
     LoadStaticInfo()
@@ -823,7 +823,7 @@ Friend Class AnnotationForm
     Try
       ' The list value is used here and SelectedIndex when saving; they agree because items are
       ' added in index order.
-      GoAnnot.borderStyle = CType(CMB_BorderStyle.RENVEVIAListSelectedValue(), System.Drawing.Drawing2D.DashStyle)
+      GoAnnot.borderStyle = CType(CMB_BorderStyle.AFTListSelectedValue(), System.Drawing.Drawing2D.DashStyle)
       DiagramAn.Refresh()
     Catch ex As Exception
     End Try

@@ -136,7 +136,7 @@ Partial Friend Class AreaChangeForm
                             LBL_AreaRatio.BackColor = BackColor
                         End If
                     End If
-                    Temp = CMB_BaseAreaType.RENVEVIAListSelectedValue()
+                    Temp = CMB_BaseAreaType.AFTListSelectedValue()
                     ' Base area types 2 and 3 are highlighted as user-entered values, in line with
                     ' the user value loaded for types 2 and above.
                     If Temp = 2 Or Temp = 3 Then TXT_UserBaseArea.BackColor = BackColor
@@ -247,7 +247,7 @@ Partial Friend Class AreaChangeForm
             End If
         End If
 
-        Dim ActualTabStopCount As Integer = SetTabStopsInRENVEVIAListBox(LST_CostsInfo, New Integer() {50})
+        Dim ActualTabStopCount As Integer = SetTabStopsInAFTListBox(LST_CostsInfo, New Integer() {50})
 
         TAB_Specs.SelectedIndex = 0
 
@@ -336,7 +336,7 @@ Partial Friend Class AreaChangeForm
             ' by the first call.
             If CurrentJctIndex > 0 Then Call SetConnectedPipeData()
 
-            CMB_BaseAreaType.SelectedIndex = CMB_BaseAreaType.RENVEVIAListGetIndex(.BaseAreaType)
+            CMB_BaseAreaType.SelectedIndex = CMB_BaseAreaType.AFTListGetIndex(.BaseAreaType)
             ' Base area types 2 and above carry a user value and units. The value is shown only
             ' when its units are found in the list.
             If .BaseAreaType >= 2 Then
@@ -449,7 +449,7 @@ Partial Friend Class AreaChangeForm
         ' found, and the selection is cleared so nothing is picked by default.
         Index = ScenarioMgr.FindParentArrayIndex(1, JctObj(CurrentJctIndex).Number)
         If Index > 0 Then
-            CMB_SameAs.RENVEVIAListInsert(0, "Parent Junction Data", Index)
+            CMB_SameAs.AFTListInsert(0, "Parent Junction Data", Index)
             CMB_SameAs.SelectedIndex = -1
         End If
 

@@ -76,7 +76,7 @@ Partial Friend Class AreaChangeForm
 			.BaseAreaUnits = "None"
 			
 			'Base Area Type
-			.BaseAreaType = CType(CMB_BaseAreaType.RENVEVIAListSelectedValue(), BaseAreaTypeEnum)
+			.BaseAreaType = CType(CMB_BaseAreaType.AFTListSelectedValue(), BaseAreaTypeEnum)
 			' With no selection the value is negative, so it falls back to upstream.
 			If .BaseAreaType < 0 Then
 				.BaseAreaType = BaseAreaTypeEnum.baseareaUpstream
@@ -111,7 +111,7 @@ Partial Friend Class AreaChangeForm
 			'Clear the design alerts
 			.ClearAllDesignAlerts()
 			'Add them back
-			Dim I As RENVEVIAListItem
+			Dim I As AFTListItem
 			For	Each I In LST_DesignAlerts.CheckedItems
 				.AddDesignAlert(I.Value, 2, COMPDATA.objtypesEnum.objtypeJct)
 			Next 
@@ -210,7 +210,7 @@ Partial Friend Class AreaChangeForm
 			'ERROR CHECKING POINT
 			MsgText = "Standard type area change losses cannot be modified. To enter a"
 			MsgText = MsgText & " custom loss coefficient select the Custom type area change."
-			MsgBox(MsgText, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+			MsgBox(MsgText, MsgBoxStyle.Exclamation, AFTAppName)
 			KeyCode = 0
 			eventArgs.Handled = True
 		End If
@@ -224,7 +224,7 @@ Partial Friend Class AreaChangeForm
 			'ERROR CHECKING POINT
 			MsgText = "Standard type area change losses cannot be modified. To enter a"
 			MsgText = MsgText & " custom loss coefficient select the User Specified type area change."
-			MsgBox(MsgText, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+			MsgBox(MsgText, MsgBoxStyle.Exclamation, AFTAppName)
 			KeyAscii = 0
 		End If
 		' Setting KeyChar to Chr(0) and Handled stops the character from reaching the box.
@@ -556,7 +556,7 @@ Partial Friend Class AreaChangeForm
 		If e.Index < 0 Then
 			Exit Sub
 		End If
-		Dim Index As Integer = CType(LST_DesignAlerts.Items(e.Index), RENVEVIAListItem).Value
+		Dim Index As Integer = CType(LST_DesignAlerts.Items(e.Index), AFTListItem).Value
 		Dim DAIndex As Integer
 		' CheckState converts to Boolean: Unchecked gives False, and Checked or Indeterminate
 		' gives True.

@@ -2,7 +2,7 @@ Partial Class AreaChangeForm
     Inherits System.Windows.Forms.Form
 
     Public WithEvents TXT_UserBaseArea As System.Windows.Forms.TextBox
-    Public WithEvents CMB_UserBaseAreaUnits As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_UserBaseAreaUnits As CodeBase.AFTComboBox
     Public WithEvents FRM_BaseAreaType As System.Windows.Forms.GroupBox
     Public WithEvents OPT_Type_User As System.Windows.Forms.RadioButton
     Public WithEvents OPT_Type_Abrupt As System.Windows.Forms.RadioButton
@@ -29,14 +29,14 @@ Partial Class AreaChangeForm
     Public WithEvents CHK_DisplayName As System.Windows.Forms.CheckBox
     Public WithEvents FRM_Display As System.Windows.Forms.GroupBox
     Public WithEvents CHK_DefaultIconSize As System.Windows.Forms.CheckBox
-    Public WithEvents CMB_IconSize As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_IconSize As CodeBase.AFTComboBox
     Public WithEvents BTN_ChangeIcon As System.Windows.Forms.Button
     Public WithEvents LBL_IconSize As System.Windows.Forms.Label
     Public WithEvents IMG_Icon As System.Windows.Forms.PictureBox
     Public WithEvents FRM_Icon As System.Windows.Forms.GroupBox
     Public WithEvents TXT_InitialTemperature As System.Windows.Forms.TextBox
-    Public WithEvents CMB_InitialTemperatureUnits As CodeBase.RENVEVIAComboBox
-    Public WithEvents CMB_InitialPressureUnits As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_InitialTemperatureUnits As CodeBase.AFTComboBox
+    Public WithEvents CMB_InitialPressureUnits As CodeBase.AFTComboBox
     Public WithEvents TXT_InitialPressure As System.Windows.Forms.TextBox
     Public WithEvents OPT_InitialPressure As System.Windows.Forms.RadioButton
     Public WithEvents OPT_InitialHead As System.Windows.Forms.RadioButton
@@ -46,7 +46,7 @@ Partial Class AreaChangeForm
     Public WithEvents _FRM_TabFolder_1 As System.Windows.Forms.Panel
     Public WithEvents TAB_Optional As C1.Win.C1Command.C1DockingTabPage
     Public WithEvents BTN_SetJctCost As System.Windows.Forms.Button
-    Public WithEvents LST_CostsInfo As CodeBase.RENVEVIAListBox
+    Public WithEvents LST_CostsInfo As CodeBase.AFTListBox
     Public WithEvents OPT_Cost_IncludeAll As System.Windows.Forms.RadioButton
     Public WithEvents OPT_Cost_CostReportOnly As System.Windows.Forms.RadioButton
     Public WithEvents OPT_Cost_DoNotInclude As System.Windows.Forms.RadioButton
@@ -58,7 +58,7 @@ Partial Class AreaChangeForm
     Public WithEvents TXT_Notes As System.Windows.Forms.TextBox
     Public WithEvents _FRM_TabFolder_3 As System.Windows.Forms.Panel
     Public WithEvents TAB_Notes As C1.Win.C1Command.C1DockingTabPage
-    Public WithEvents LST_Undefined As CodeBase.RENVEVIAListBox
+    Public WithEvents LST_Undefined As CodeBase.AFTListBox
     Public WithEvents LBL_Undefined As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_4 As System.Windows.Forms.Panel
     Public WithEvents TAB_Status As C1.Win.C1Command.C1DockingTabPage

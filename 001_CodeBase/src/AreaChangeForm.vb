@@ -46,7 +46,7 @@ Partial Friend Class AreaChangeForm
 	''' Assigning a different control to the field moves those handlers to it.
 	''' </summary>
 	Public WithEvents TXT_Elevation As System.Windows.Forms.TextBox
-	Public WithEvents CMB_ElevationUnits As CodeBase.RENVEVIAComboBox
+	Public WithEvents CMB_ElevationUnits As CodeBase.AFTComboBox
 	Public WithEvents TXT_ElevationOut As System.Windows.Forms.TextBox
 	Public WithEvents CHK_ElevationSame As System.Windows.Forms.CheckBox
 	Public WithEvents LBL_ElevationIn As System.Windows.Forms.Label
@@ -57,18 +57,18 @@ Partial Friend Class AreaChangeForm
 	Public WithEvents LBL_DownstreamPipe As System.Windows.Forms.Label
 	Public WithEvents LBL_UpstreamPipe As System.Windows.Forms.Label
 	Public WithEvents FRM_Pipes As System.Windows.Forms.GroupBox
-	Public WithEvents CMB_CustomList As CodeBase.RENVEVIAComboBox
+	Public WithEvents CMB_CustomList As CodeBase.AFTComboBox
 	Public WithEvents TXT_JctNumber As System.Windows.Forms.TextBox
 	Public WithEvents BTN_Help As System.Windows.Forms.Button
 	Public WithEvents BTN_Cancel As System.Windows.Forms.Button
 	Public WithEvents BTN_OK As System.Windows.Forms.Button
-	Public WithEvents CMB_Name As CodeBase.RENVEVIAComboBox
+	Public WithEvents CMB_Name As CodeBase.AFTComboBox
 	Public WithEvents BTN_Jump As System.Windows.Forms.Button
-	Public WithEvents CMB_SameAs As CodeBase.RENVEVIAComboBox
+	Public WithEvents CMB_SameAs As CodeBase.AFTComboBox
 	Public WithEvents TXT_RestrictedArea As System.Windows.Forms.TextBox
-	Public WithEvents CMB_RestrictedAreaUnits As CodeBase.RENVEVIAComboBox
+	Public WithEvents CMB_RestrictedAreaUnits As CodeBase.AFTComboBox
 	Public WithEvents FRM_RestrictedArea As System.Windows.Forms.GroupBox
-	Public WithEvents CMB_BaseAreaType As CodeBase.RENVEVIAComboBox
+	Public WithEvents CMB_BaseAreaType As CodeBase.AFTComboBox
 	Friend WithEvents TXT_BaseArea As System.Windows.Forms.TextBox
 	Friend WithEvents TAB_DesignAlerts As C1.Win.C1Command.C1DockingTabPage
 #End Region 

@@ -18,7 +18,7 @@ Partial Class BillForm
 	'Required by the Windows Form Designer
 	Private components As System.ComponentModel.IContainer
 	Public ToolTip1 As System.Windows.Forms.ToolTip
-	Public WithEvents LST_Data As RENVEVIAListBox
+	Public WithEvents LST_Data As AFTListBox
     Public WithEvents BTN_Print As System.Windows.Forms.Button
     Public WithEvents BTN_Export As System.Windows.Forms.Button
     Public WithEvents BTN_Cancel As System.Windows.Forms.Button
@@ -29,7 +29,7 @@ Partial Class BillForm
     <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
         Me.ToolTip1 = New System.Windows.Forms.ToolTip(components)
-        Me.LST_Data = New RENVEVIAListBox()
+        Me.LST_Data = New AFTListBox()
         Me.BTN_Print = New System.Windows.Forms.Button()
         Me.BTN_Export = New System.Windows.Forms.Button()
         Me.BTN_Cancel = New System.Windows.Forms.Button()

@@ -49,7 +49,7 @@ Friend Class BillForm
 
         If Err.Number <> 0 Then
             TotalLengthStr = "The following error occurred while saving to file:" & vbNewLine & vbNewLine & Space(6) & CMDialogErrorCheck(Err.Number)
-            MsgBox(TotalLengthStr, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, RENVEVIAAppName)
+            MsgBox(TotalLengthStr, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, AFTAppName)
             Err.Clear()
             Exit Sub
         End If
@@ -541,7 +541,7 @@ Friend Class BillForm
         "or it can be exported to file in a format ready for spreadsheet software. Once opened within a " & _
         "spreadsheet, pricing information can be entered in adjacent columns to obtain the cost of the " & _
         "specified materials."
-        MsgBox(MsgStr, MsgBoxStyle.Information, RENVEVIAAppName)
+        MsgBox(MsgStr, MsgBoxStyle.Information, AFTAppName)
 
     End Sub
 
@@ -1543,12 +1543,12 @@ Friend Class BillForm
         Ctr1 = 1
         For Ctr = 1 To InfoIndex
             If Len(InfoString(Ctr)) = 0 Then
-                LST_Data.RENVEVIAListAdd(" ", -1)
+                LST_Data.AFTListAdd(" ", -1)
                 Ctr1 = 1
             ElseIf InfoString(Ctr) = InfoString(Ctr + 1) Then
                 Ctr1 = Ctr1 + 1
             Else
-                LST_Data.RENVEVIAListAdd(vbTab & InfoString(Ctr) & vbTab & Trim(Str(Ctr1)), -1)
+                LST_Data.AFTListAdd(vbTab & InfoString(Ctr) & vbTab & Trim(Str(Ctr1)), -1)
                 Ctr1 = 1
             End If
         Next Ctr
@@ -1623,18 +1623,18 @@ Friend Class BillForm
         Ctr1 = 1
         For Ctr = 1 To InfoIndex
             If Len(InfoString(Ctr)) = 0 Then
-                LST_Data.RENVEVIAListAdd(" ", -1)
+                LST_Data.AFTListAdd(" ", -1)
             ElseIf Len(InfoString(Ctr - 1)) = 0 Then
                 Ctr1 = 1
-                LST_Data.RENVEVIAListAdd(InfoString(Ctr), -1)
+                LST_Data.AFTListAdd(InfoString(Ctr), -1)
             ElseIf InStr(InfoString(Ctr), "Number of Pipe Segments") > 0 Then
-                LST_Data.RENVEVIAListAdd(InfoString(Ctr), -1)
+                LST_Data.AFTListAdd(InfoString(Ctr), -1)
             ElseIf InStr(InfoString(Ctr), "Total Length of Pipe") > 0 Then
-                LST_Data.RENVEVIAListAdd(InfoString(Ctr), -1)
+                LST_Data.AFTListAdd(InfoString(Ctr), -1)
             ElseIf InfoString(Ctr) = InfoString(Ctr + 1) Then
                 Ctr1 = Ctr1 + 1
             Else
-                LST_Data.RENVEVIAListAdd(vbTab & InfoString(Ctr) & vbTab & Trim(Str(Ctr1)), -1)
+                LST_Data.AFTListAdd(vbTab & InfoString(Ctr) & vbTab & Trim(Str(Ctr1)), -1)
                 Ctr1 = 1
             End If
         Next Ctr
@@ -1642,8 +1642,8 @@ Friend Class BillForm
         ' Create Elbow  Information and add to list.
         If NumberOfComponentTypes(6) > 0 Or AddLossCatUsed(1) Then
             ' blank line
-            LST_Data.RENVEVIAListAdd(" ", -1)
-            LST_Data.RENVEVIAListAdd("Elbows", -1)
+            LST_Data.AFTListAdd(" ", -1)
+            LST_Data.AFTListAdd("Elbows", -1)
             For LossType = 0 To AddLossMgr(1).NumTypes
                 If LossType = 0 Then
                     MaterialName = "None"
@@ -1675,11 +1675,11 @@ Friend Class BillForm
                 If InfoIndex > 0 Then
 
                     If EmptyString(MaterialName) Then
-                        LST_Data.RENVEVIAListAdd("User Specified", -1)
+                        LST_Data.AFTListAdd("User Specified", -1)
                     Else
-                        LST_Data.RENVEVIAListAdd(MaterialName, -1)
+                        LST_Data.AFTListAdd(MaterialName, -1)
                     End If
-                    LST_Data.RENVEVIAListAdd("Total= " & ToSTR(InfoIndex), -1)
+                    LST_Data.AFTListAdd("Total= " & ToSTR(InfoIndex), -1)
                     DisplayData(InfoString, InfoIndex)
                 End If
             Next LossType
@@ -1690,9 +1690,9 @@ Friend Class BillForm
             CreateTeeData(InfoString, InfoIndex)
             If InfoIndex > 0 Then
                 ' blank line
-                LST_Data.RENVEVIAListAdd(" ", -1)
-                LST_Data.RENVEVIAListAdd("Tees and Wyes", -1)
-                LST_Data.RENVEVIAListAdd("Total= " & ToSTR(InfoIndex), -1)
+                LST_Data.AFTListAdd(" ", -1)
+                LST_Data.AFTListAdd("Tees and Wyes", -1)
+                LST_Data.AFTListAdd("Total= " & ToSTR(InfoIndex), -1)
                 DisplayData(InfoString, InfoIndex)
             End If
         End If
@@ -1700,44 +1700,44 @@ Friend Class BillForm
         ' Create Branch Information and add to list.
         If NumberOfComponentTypes(1) > 0 Then
             ' blank line
-            LST_Data.RENVEVIAListAdd(" ", -1)
-            LST_Data.RENVEVIAListAdd("Branches", -1)
+            LST_Data.AFTListAdd(" ", -1)
+            LST_Data.AFTListAdd("Branches", -1)
             ReDim InfoString(10000)
             CreateBranchData(InfoString, InfoIndex)
             If InfoIndex > 0 Then
-                LST_Data.RENVEVIAListAdd("Total= " & ToSTR(InfoIndex), -1)
+                LST_Data.AFTListAdd("Total= " & ToSTR(InfoIndex), -1)
                 DisplayData(InfoString, InfoIndex)
             End If
         End If
 
         If NumberOfComponentTypes(11) > 0 Then
             ' blank line
-            LST_Data.RENVEVIAListAdd(" ", -1)
-            LST_Data.RENVEVIAListAdd("Dead Ends", -1)
+            LST_Data.AFTListAdd(" ", -1)
+            LST_Data.AFTListAdd("Dead Ends", -1)
             ReDim InfoString(10000)
             CreateDeadEndData(InfoString, InfoIndex)
             If InfoIndex > 0 Then
-                LST_Data.RENVEVIAListAdd("Total= " & ToSTR(InfoIndex), -1)
+                LST_Data.AFTListAdd("Total= " & ToSTR(InfoIndex), -1)
                 DisplayData(InfoString, InfoIndex)
             End If
         End If
         ' Create Spray exit Information and add to list.
         If NumberOfComponentTypes(16) > 0 Then
             ' blank line
-            LST_Data.RENVEVIAListAdd(" ", -1)
-            LST_Data.RENVEVIAListAdd("Spray Discharge Exits", -1)
+            LST_Data.AFTListAdd(" ", -1)
+            LST_Data.AFTListAdd("Spray Discharge Exits", -1)
             ReDim InfoString(10000)
             CreateSprayData(InfoString, InfoIndex)
             If InfoIndex > 0 Then
-                LST_Data.RENVEVIAListAdd("Total= " & ToSTR(InfoIndex), -1)
+                LST_Data.AFTListAdd("Total= " & ToSTR(InfoIndex), -1)
                 DisplayData(InfoString, InfoIndex)
             End If
         End If
         ' Create Valve Information and add to list.
         If NumberOfComponentTypes(8) > 0 Or AddLossCatUsed(2) Then
             ' blank line
-            LST_Data.RENVEVIAListAdd(" ", -1)
-            LST_Data.RENVEVIAListAdd("Valves", -1)
+            LST_Data.AFTListAdd(" ", -1)
+            LST_Data.AFTListAdd("Valves", -1)
             For LossType = 0 To AddLossMgr(2).NumTypes
                 If LossType = 0 Then
                     MaterialName = "None"
@@ -1757,11 +1757,11 @@ Friend Class BillForm
                 CreateValveData(InfoString, InfoIndex, ValveType, MaterialName)
                 If InfoIndex > 0 Then
                     If EmptyString(MaterialName) Then
-                        LST_Data.RENVEVIAListAdd("User Specified", -1)
+                        LST_Data.AFTListAdd("User Specified", -1)
                     Else
-                        LST_Data.RENVEVIAListAdd(MaterialName, -1)
+                        LST_Data.AFTListAdd(MaterialName, -1)
                     End If
-                    LST_Data.RENVEVIAListAdd("Total= " & ToSTR(InfoIndex), -1)
+                    LST_Data.AFTListAdd("Total= " & ToSTR(InfoIndex), -1)
                     DisplayData(InfoString, InfoIndex)
                 End If
             Next LossType
@@ -1776,12 +1776,12 @@ Friend Class BillForm
             If InfoIndex > 0 Then
                 If Not HaveTitle Then
                     ' blank line
-                    LST_Data.RENVEVIAListAdd(" ", -1)
-                    LST_Data.RENVEVIAListAdd("Control Valves", -1)
+                    LST_Data.AFTListAdd(" ", -1)
+                    LST_Data.AFTListAdd("Control Valves", -1)
                     HaveTitle = True
                 End If
-                LST_Data.RENVEVIAListAdd("PRV's", -1)
-                LST_Data.RENVEVIAListAdd("Total= " & ToSTR(InfoIndex), -1)
+                LST_Data.AFTListAdd("PRV's", -1)
+                LST_Data.AFTListAdd("Total= " & ToSTR(InfoIndex), -1)
                 DisplayData(InfoString, InfoIndex)
             End If
             'PSV's
@@ -1790,12 +1790,12 @@ Friend Class BillForm
             If InfoIndex > 0 Then
                 If Not HaveTitle Then
                     ' blank line
-                    LST_Data.RENVEVIAListAdd(" ", -1)
-                    LST_Data.RENVEVIAListAdd("Control Valves", 1)
+                    LST_Data.AFTListAdd(" ", -1)
+                    LST_Data.AFTListAdd("Control Valves", 1)
                     HaveTitle = True
                 End If
-                LST_Data.RENVEVIAListAdd("PSV's", -1)
-                LST_Data.RENVEVIAListAdd("Total= " & ToSTR(InfoIndex), -1)
+                LST_Data.AFTListAdd("PSV's", -1)
+                LST_Data.AFTListAdd("Total= " & ToSTR(InfoIndex), -1)
                 DisplayData(InfoString, InfoIndex)
             End If
             'FCV's
@@ -1804,12 +1804,12 @@ Friend Class BillForm
             If InfoIndex > 0 Then
                 If Not HaveTitle Then
                     ' blank line
-                    LST_Data.RENVEVIAListAdd(" ", -1)
-                    LST_Data.RENVEVIAListAdd("Control Valves", -1)
+                    LST_Data.AFTListAdd(" ", -1)
+                    LST_Data.AFTListAdd("Control Valves", -1)
                     HaveTitle = True
                 End If
-                LST_Data.RENVEVIAListAdd("FCV's", -1)
-                LST_Data.RENVEVIAListAdd("Total= " & ToSTR(InfoIndex), -1)
+                LST_Data.AFTListAdd("FCV's", -1)
+                LST_Data.AFTListAdd("Total= " & ToSTR(InfoIndex), -1)
                 DisplayData(InfoString, InfoIndex)
             End If
         End If
@@ -1817,8 +1817,8 @@ Friend Class BillForm
         ' Create Check Valve Information And add to list.
         If NumberOfComponentTypes(10) > 0 Or AddLossCatUsed(3) Then
             ' blank line
-            LST_Data.RENVEVIAListAdd(" ", -1)
-            LST_Data.RENVEVIAListAdd("Check Valves", -1)
+            LST_Data.AFTListAdd(" ", -1)
+            LST_Data.AFTListAdd("Check Valves", -1)
             For LossType = 0 To AddLossMgr(3).NumTypes
                 If LossType = 0 Then
                     MaterialName = "None"
@@ -1838,11 +1838,11 @@ Friend Class BillForm
                 CreateCheckValveData(InfoString, InfoIndex, ValveType, MaterialName)
                 If InfoIndex > 0 Then
                     If EmptyString(MaterialName) Then
-                        LST_Data.RENVEVIAListAdd("User Specified", -1)
+                        LST_Data.AFTListAdd("User Specified", -1)
                     Else
-                        LST_Data.RENVEVIAListAdd(MaterialName, -1)
+                        LST_Data.AFTListAdd(MaterialName, -1)
                     End If
-                    LST_Data.RENVEVIAListAdd("Total= " & ToSTR(InfoIndex), -1)
+                    LST_Data.AFTListAdd("Total= " & ToSTR(InfoIndex), -1)
                     DisplayData(InfoString, InfoIndex)
                 End If
             Next LossType
@@ -1850,12 +1850,12 @@ Friend Class BillForm
 
         If NumberOfComponentTypes(27) > 0 Then
             ' blank line
-            LST_Data.RENVEVIAListAdd(" ", -1)
-            LST_Data.RENVEVIAListAdd("Three-Way Valves", -1)
+            LST_Data.AFTListAdd(" ", -1)
+            LST_Data.AFTListAdd("Three-Way Valves", -1)
             ReDim InfoString(10000)
             CreateThreeWayValveData(InfoString, InfoIndex)
             If InfoIndex > 0 Then
-                LST_Data.RENVEVIAListAdd("Total= " & ToSTR(InfoIndex), -1)
+                LST_Data.AFTListAdd("Total= " & ToSTR(InfoIndex), -1)
                 DisplayData(InfoString, InfoIndex)
             End If
         End If
@@ -1863,22 +1863,22 @@ Friend Class BillForm
         ' Create Relief Valve Information and add to list.
         If NumberOfComponentTypes(21) > 0 Then
             ' blank line
-            LST_Data.RENVEVIAListAdd(" ", -1)
-            LST_Data.RENVEVIAListAdd("Relief Valves", -1)
+            LST_Data.AFTListAdd(" ", -1)
+            LST_Data.AFTListAdd("Relief Valves", -1)
             'Internal
             ReDim InfoString(10000)
             CreateReliefValveData(InfoString, InfoIndex, 1)
             If InfoIndex > 0 Then
-                LST_Data.RENVEVIAListAdd("Relief Valves Internal", -1)
-                LST_Data.RENVEVIAListAdd("Total= " & ToSTR(InfoIndex), -1)
+                LST_Data.AFTListAdd("Relief Valves Internal", -1)
+                LST_Data.AFTListAdd("Total= " & ToSTR(InfoIndex), -1)
                 DisplayData(InfoString, InfoIndex)
             End If
             'At exit
             ReDim InfoString(10000)
             CreateReliefValveData(InfoString, InfoIndex, 2)
             If InfoIndex > 0 Then
-                LST_Data.RENVEVIAListAdd("Relief Valves at Exit", -1)
-                LST_Data.RENVEVIAListAdd("Total= " & ToSTR(InfoIndex), -1)
+                LST_Data.AFTListAdd("Relief Valves at Exit", -1)
+                LST_Data.AFTListAdd("Total= " & ToSTR(InfoIndex), -1)
                 DisplayData(InfoString, InfoIndex)
             End If
         End If
@@ -1886,12 +1886,12 @@ Friend Class BillForm
         ' Create Orifice Information and add to list.
         If NumberOfComponentTypes(12) > 0 Or AddLossCatUsed(4) Then
             ' blank line
-            LST_Data.RENVEVIAListAdd(" ", -1)
-            LST_Data.RENVEVIAListAdd("Orifices", -1)
+            LST_Data.AFTListAdd(" ", -1)
+            LST_Data.AFTListAdd("Orifices", -1)
             ReDim InfoString(10000)
             CreateOrificeData(InfoString, InfoIndex)
             If InfoIndex > 0 Then
-                LST_Data.RENVEVIAListAdd("Total= " & ToSTR(InfoIndex), -1)
+                LST_Data.AFTListAdd("Total= " & ToSTR(InfoIndex), -1)
                 DisplayData(InfoString, InfoIndex)
             End If
         End If
@@ -1902,9 +1902,9 @@ Friend Class BillForm
             CreateScreenData(InfoString, InfoIndex)
             If InfoIndex > 0 Then
                 ' blank line
-                LST_Data.RENVEVIAListAdd(" ", -1)
-                LST_Data.RENVEVIAListAdd("Screens", -1)
-                LST_Data.RENVEVIAListAdd("Total= " & ToSTR(InfoIndex), -1)
+                LST_Data.AFTListAdd(" ", -1)
+                LST_Data.AFTListAdd("Screens", -1)
+                LST_Data.AFTListAdd("Total= " & ToSTR(InfoIndex), -1)
                 DisplayData(InfoString, InfoIndex)
             End If
         End If
@@ -1912,12 +1912,12 @@ Friend Class BillForm
         ' Create Venturi Information and add to list.
         If NumberOfComponentTypes(13) > 0 Then
             ' blank line
-            LST_Data.RENVEVIAListAdd(" ", -1)
-            LST_Data.RENVEVIAListAdd("Venturis", -1)
+            LST_Data.AFTListAdd(" ", -1)
+            LST_Data.AFTListAdd("Venturis", -1)
             ReDim InfoString(10000)
             CreateVenturiData(InfoString, InfoIndex)
             If InfoIndex > 0 Then
-                LST_Data.RENVEVIAListAdd("Total= " & ToSTR(InfoIndex), -1)
+                LST_Data.AFTListAdd("Total= " & ToSTR(InfoIndex), -1)
                 DisplayData(InfoString, InfoIndex)
             End If
         End If
@@ -1930,12 +1930,12 @@ Friend Class BillForm
             If InfoIndex > 0 Then
                 If Not HaveTitle Then
                     ' blank line
-                    LST_Data.RENVEVIAListAdd(" ", -1)
-                    LST_Data.RENVEVIAListAdd("Area Changes", -1)
+                    LST_Data.AFTListAdd(" ", -1)
+                    LST_Data.AFTListAdd("Area Changes", -1)
                     HaveTitle = True
                 End If
-                LST_Data.RENVEVIAListAdd("Contractions", -1)
-                LST_Data.RENVEVIAListAdd("Total= " & ToSTR(InfoIndex), -1)
+                LST_Data.AFTListAdd("Contractions", -1)
+                LST_Data.AFTListAdd("Total= " & ToSTR(InfoIndex), -1)
                 DisplayData(InfoString, InfoIndex)
             End If
             'Expansions
@@ -1944,24 +1944,24 @@ Friend Class BillForm
             If InfoIndex > 0 Then
                 If Not HaveTitle Then
                     ' blank line
-                    LST_Data.RENVEVIAListAdd(" ", -1)
-                    LST_Data.RENVEVIAListAdd("Area Changes", -1)
+                    LST_Data.AFTListAdd(" ", -1)
+                    LST_Data.AFTListAdd("Area Changes", -1)
                     HaveTitle = True
                 End If
-                LST_Data.RENVEVIAListAdd("Expansions", -1)
-                LST_Data.RENVEVIAListAdd("Total= " & ToSTR(InfoIndex), -1)
+                LST_Data.AFTListAdd("Expansions", -1)
+                LST_Data.AFTListAdd("Total= " & ToSTR(InfoIndex), -1)
                 DisplayData(InfoString, InfoIndex)
             End If
         End If
         ' Create Heat Exchanger Information And add to list.
         If NumberOfComponentTypes(15) > 0 Then
             ' blank line
-            LST_Data.RENVEVIAListAdd(" ", -1)
-            LST_Data.RENVEVIAListAdd("Heat Exchangers", -1)
+            LST_Data.AFTListAdd(" ", -1)
+            LST_Data.AFTListAdd("Heat Exchangers", -1)
             ReDim InfoString(10000)
             CreateHexData(InfoString, InfoIndex)
             If InfoIndex > 0 Then
-                LST_Data.RENVEVIAListAdd("Total= " & ToSTR(InfoIndex), -1)
+                LST_Data.AFTListAdd("Total= " & ToSTR(InfoIndex), -1)
                 DisplayData(InfoString, InfoIndex)
             End If
         End If
@@ -1997,17 +1997,17 @@ Friend Class BillForm
                 If InfoIndex > 0 Then
                     If Not HaveTitle Then
                         ' blank line
-                        LST_Data.RENVEVIAListAdd(" ", -1)
-                        LST_Data.RENVEVIAListAdd("General Components", -1)
+                        LST_Data.AFTListAdd(" ", -1)
+                        LST_Data.AFTListAdd("General Components", -1)
                         HaveTitle = True
                     End If
 
                     If EmptyString(MaterialName) Then
-                        LST_Data.RENVEVIAListAdd("User Specified", -1)
+                        LST_Data.AFTListAdd("User Specified", -1)
                     Else
-                        LST_Data.RENVEVIAListAdd(MaterialName, -1)
+                        LST_Data.AFTListAdd(MaterialName, -1)
                     End If
-                    LST_Data.RENVEVIAListAdd("Total= " & ToSTR(InfoIndex), -1)
+                    LST_Data.AFTListAdd("Total= " & ToSTR(InfoIndex), -1)
                     DisplayData(InfoString, InfoIndex)
                 End If
             Next LossType
@@ -2016,36 +2016,36 @@ Friend Class BillForm
         ' Create Other component Type data and add to list.
         If NumberOfComponentTypes(17) > 0 Then
             ' blank line
-            LST_Data.RENVEVIAListAdd(" ", -1)
-            LST_Data.RENVEVIAListAdd("Pumps", -1)
+            LST_Data.AFTListAdd(" ", -1)
+            LST_Data.AFTListAdd("Pumps", -1)
             ReDim InfoString(10000)
             CreateMiscData(InfoString, InfoIndex, 17)
             If InfoIndex > 0 Then
-                LST_Data.RENVEVIAListAdd("Total= " & ToSTR(InfoIndex), -1)
+                LST_Data.AFTListAdd("Total= " & ToSTR(InfoIndex), -1)
                 DisplayData(InfoString, InfoIndex)
             End If
         End If
 
         If NumberOfComponentTypes(18) > 0 Then
             ' blank line
-            LST_Data.RENVEVIAListAdd(" ", -1)
-            LST_Data.RENVEVIAListAdd("Jet Pumps", -1)
+            LST_Data.AFTListAdd(" ", -1)
+            LST_Data.AFTListAdd("Jet Pumps", -1)
             ReDim InfoString(10000)
             CreateMiscData(InfoString, InfoIndex, 18)
             If InfoIndex > 0 Then
-                LST_Data.RENVEVIAListAdd("Total= " & ToSTR(InfoIndex), -1)
+                LST_Data.AFTListAdd("Total= " & ToSTR(InfoIndex), -1)
                 DisplayData(InfoString, InfoIndex)
             End If
         End If
 
         If NumberOfComponentTypes(2) > 0 Then
             ' blank line
-            LST_Data.RENVEVIAListAdd(" ", -1)
-            LST_Data.RENVEVIAListAdd("Reservoirs", -1)
+            LST_Data.AFTListAdd(" ", -1)
+            LST_Data.AFTListAdd("Reservoirs", -1)
             ReDim InfoString(10000)
             CreateMiscData(InfoString, InfoIndex, 2)
             If InfoIndex > 0 Then
-                LST_Data.RENVEVIAListAdd("Total= " & ToSTR(InfoIndex), -1)
+                LST_Data.AFTListAdd("Total= " & ToSTR(InfoIndex), -1)
                 DisplayData(InfoString, InfoIndex)
             End If
         End If

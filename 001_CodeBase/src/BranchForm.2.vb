@@ -67,7 +67,7 @@ Partial Friend Class BranchForm
             End If
         End If
 
-        I = SetTabStopsInRENVEVIAListBox(LST_CostsInfo, New Integer() {50})
+        I = SetTabStopsInAFTListBox(LST_CostsInfo, New Integer() {50})
 
         ' At complexity level 100 and above, the flow, sizing, transient and design alert parts
         ' are hidden and the remaining frames are moved up.
@@ -185,7 +185,7 @@ Partial Friend Class BranchForm
 
         If FormUsage = specwinUsageEnum.specwinUsageNormal Then
             If Not FormJctObj.JBranch.SteadyTransientConsistent(FormJctObj, ErrMsg) Then
-                MsgBox(ErrMsg, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+                MsgBox(ErrMsg, MsgBoxStyle.Exclamation, AFTAppName)
                 UnloadJctData = False
                 Exit Function
             End If
@@ -318,8 +318,8 @@ Partial Friend Class BranchForm
                     Select Case I
 
                     Case 0 'first event
-                        .EventParameter(I) = CMB_EventParameter_FirstEvent.RENVEVIAListSelectedValue()
-                        .EventOperator(I) = CMB_EventOperator_FirstEvent.RENVEVIAListSelectedValue()
+                        .EventParameter(I) = CMB_EventParameter_FirstEvent.AFTListSelectedValue()
+                        .EventOperator(I) = CMB_EventOperator_FirstEvent.AFTListSelectedValue()
                         ' An empty value box stores 0 with units "None" rather than failing the
                         ' conversion.
                         If Len(TXT_EventValue_FirstEvent.Text) > 0 Then
@@ -332,21 +332,21 @@ Partial Friend Class BranchForm
                         ' A location or object combo with no selection keeps the previously stored
                         ' value.
                         If CMB_EventFirstLocation_FirstEvent.SelectedIndex >= 0 Then
-                            .EventFirstLocation(I) = CMB_EventFirstLocation_FirstEvent.RENVEVIAListSelectedValue()
+                            .EventFirstLocation(I) = CMB_EventFirstLocation_FirstEvent.AFTListSelectedValue()
                         End If
                         If CMB_EventFirstObject_FirstEvent.SelectedIndex >= 0 Then
-                            .EventFirstObject(I) = CMB_EventFirstObject_FirstEvent.RENVEVIAListSelectedValue()
+                            .EventFirstObject(I) = CMB_EventFirstObject_FirstEvent.AFTListSelectedValue()
                         End If
                         If CMB_EventSecondLocation_FirstEvent.SelectedIndex >= 0 Then
-                            .EventSecondLocation(I) = CMB_EventSecondLocation_FirstEvent.RENVEVIAListSelectedValue()
+                            .EventSecondLocation(I) = CMB_EventSecondLocation_FirstEvent.AFTListSelectedValue()
                         End If
                         If CMB_EventSecondObject_FirstEvent.SelectedIndex >= 0 Then
-                            .EventSecondObject(I) = CMB_EventSecondObject_FirstEvent.RENVEVIAListSelectedValue()
+                            .EventSecondObject(I) = CMB_EventSecondObject_FirstEvent.AFTListSelectedValue()
                         End If
 
                     Case 1 'second event
-                        .EventParameter(I) = CMB_EventParameter_SecondEvent.RENVEVIAListSelectedValue()
-                        .EventOperator(I) = CMB_EventOperator_SecondEvent.RENVEVIAListSelectedValue()
+                        .EventParameter(I) = CMB_EventParameter_SecondEvent.AFTListSelectedValue()
+                        .EventOperator(I) = CMB_EventOperator_SecondEvent.AFTListSelectedValue()
                         If Len(TXT_EventValue_SecondEvent.Text) > 0 Then
                             .EventValue(I) = CSingle(TXT_EventValue_SecondEvent.Text, False, False)
                             .EventValueUnits(I) = Trim(CMB_EventValueUnits_SecondEvent.Text)
@@ -355,16 +355,16 @@ Partial Friend Class BranchForm
                             .EventValueUnits(I) = "None"
                         End If
                         If CMB_EventFirstLocation_SecondEvent.SelectedIndex >= 0 Then
-                            .EventFirstLocation(I) = CMB_EventFirstLocation_SecondEvent.RENVEVIAListSelectedValue()
+                            .EventFirstLocation(I) = CMB_EventFirstLocation_SecondEvent.AFTListSelectedValue()
                         End If
                         If CMB_EventFirstObject_SecondEvent.SelectedIndex >= 0 Then
-                            .EventFirstObject(I) = CMB_EventFirstObject_SecondEvent.RENVEVIAListSelectedValue()
+                            .EventFirstObject(I) = CMB_EventFirstObject_SecondEvent.AFTListSelectedValue()
                         End If
                         If CMB_EventSecondLocation_SecondEvent.SelectedIndex >= 0 Then
-                            .EventSecondLocation(I) = CMB_EventSecondLocation_SecondEvent.RENVEVIAListSelectedValue()
+                            .EventSecondLocation(I) = CMB_EventSecondLocation_SecondEvent.AFTListSelectedValue()
                         End If
                         If CMB_EventSecondObject_SecondEvent.SelectedIndex >= 0 Then
-                            .EventSecondObject(I) = CMB_EventSecondObject_SecondEvent.RENVEVIAListSelectedValue()
+                            .EventSecondObject(I) = CMB_EventSecondObject_SecondEvent.AFTListSelectedValue()
                         End If
 
                     End Select
@@ -663,7 +663,7 @@ Partial Friend Class BranchForm
 
         Else
             StandardText = "Could not find specified custom junction type in user database."
-            MsgBox(StandardText, MsgBoxStyle.Information, RENVEVIAAppName)
+            MsgBox(StandardText, MsgBoxStyle.Information, AFTAppName)
             ' LoadFlag has to be reset here, because this path never reaches
             ' LoadDataFromCustomObj, which would otherwise reset it.
             LoadFlag = False
@@ -687,10 +687,10 @@ Partial Friend Class BranchForm
 
         ' The parent entry is only honoured at index 0 and is copied with junction number 0.
         If JctName = "Parent Junction Data" And CMB_SameAs.SelectedIndex = 0 Then
-            NewJctIndex = CMB_SameAs.RENVEVIAListSelectedValue()
+            NewJctIndex = CMB_SameAs.AFTListSelectedValue()
             CopyOtherJct(NewJctIndex, 0, True)
         Else
-            NewJctIndex = CMB_SameAs.RENVEVIAListSelectedValue()
+            NewJctIndex = CMB_SameAs.AFTListSelectedValue()
             NewJctNum = JctObj(NewJctIndex).Number
             ' Copying the junction onto itself is skipped.
             If NewJctIndex = CurrentJctIndex Then Exit Sub

@@ -14,7 +14,7 @@ Partial Class BranchForm
     Public WithEvents BTN_ClearText As Button
     Public WithEvents _FRM_TabFolder_4 As Panel
     Public WithEvents TAB_Notes As C1.Win.C1Command.C1DockingTabPage
-    Public WithEvents LST_Undefined As RENVEVIAListBox
+    Public WithEvents LST_Undefined As AFTListBox
     Public WithEvents LBL_Undefined As Label
     Public WithEvents _FRM_TabFolder_5 As Panel
     Public WithEvents TAB_Status As C1.Win.C1Command.C1DockingTabPage

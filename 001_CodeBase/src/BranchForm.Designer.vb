@@ -5,11 +5,11 @@ Partial Class BranchForm
 
     Public WithEvents BTN_Help As System.Windows.Forms.Button
     Public WithEvents TXT_JctNumber As System.Windows.Forms.TextBox
-    Public WithEvents CMB_CustomList As RENVEVIAComboBox
-    Public WithEvents CMB_ElevationUnits As RENVEVIAComboBox
+    Public WithEvents CMB_CustomList As AFTComboBox
+    Public WithEvents CMB_ElevationUnits As AFTComboBox
     Public WithEvents TXT_Elevation As System.Windows.Forms.TextBox
     Public WithEvents FRM_Elevation As System.Windows.Forms.GroupBox
-    Public WithEvents CMB_ElevDeltaUnits As RENVEVIAComboBox
+    Public WithEvents CMB_ElevDeltaUnits As AFTComboBox
     Public WithEvents BTN_MakePipesSame As System.Windows.Forms.Button
     Public WithEvents GRD_PipeData As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
     Public WithEvents _FRM_TabFolder_0 As System.Windows.Forms.Panel
@@ -36,14 +36,14 @@ Partial Class BranchForm
     Public WithEvents OPT_StartTransient_Single As System.Windows.Forms.RadioButton
     Public WithEvents OPT_StartTransient_Time As System.Windows.Forms.RadioButton
     Public WithEvents OPT_StartTransient_DualCyclic As System.Windows.Forms.RadioButton
-    Public WithEvents CMB_EventOperator_FirstEvent As RENVEVIAComboBox
-    Public WithEvents CMB_EventSecondObject_FirstEvent As RENVEVIAComboBox
-    Public WithEvents CMB_EventSecondLocation_FirstEvent As RENVEVIAComboBox
-    Public WithEvents CMB_EventFirstObject_FirstEvent As RENVEVIAComboBox
-    Public WithEvents CMB_EventFirstLocation_FirstEvent As RENVEVIAComboBox
+    Public WithEvents CMB_EventOperator_FirstEvent As AFTComboBox
+    Public WithEvents CMB_EventSecondObject_FirstEvent As AFTComboBox
+    Public WithEvents CMB_EventSecondLocation_FirstEvent As AFTComboBox
+    Public WithEvents CMB_EventFirstObject_FirstEvent As AFTComboBox
+    Public WithEvents CMB_EventFirstLocation_FirstEvent As AFTComboBox
     Public WithEvents TXT_EventValue_FirstEvent As System.Windows.Forms.TextBox
-    Public WithEvents CMB_EventValueUnits_FirstEvent As RENVEVIAComboBox
-    Public WithEvents CMB_EventParameter_FirstEvent As RENVEVIAComboBox
+    Public WithEvents CMB_EventValueUnits_FirstEvent As AFTComboBox
+    Public WithEvents CMB_EventParameter_FirstEvent As AFTComboBox
     Public WithEvents LBL_Operator_FirstEvent As System.Windows.Forms.Label
 #End Region
 End Class

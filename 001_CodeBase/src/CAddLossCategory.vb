@@ -47,7 +47,7 @@ Friend Class CAddLossCategory
     ''' Entry data is the master index. Entries are ordered by type, then subtype, then the order
     ''' items were added.
     ''' </summary>
-    Public Sub FillLossCombo(ByRef LocalCombo As RENVEVIAComboBox, Optional ByRef ShowSourceLetter As Boolean = True)
+    Public Sub FillLossCombo(ByRef LocalCombo As AFTComboBox, Optional ByRef ShowSourceLetter As Boolean = True)
         ' Outside EXE_Mode, errors stop the routine. In EXE_Mode each failing statement is skipped
         ' and execution carries on.
         If EXE_Mode Then
@@ -78,7 +78,7 @@ Friend Class CAddLossCategory
 
                         LossListItemIndex = mvarLossIndex(LossListArrayNum)(LossListItemPtr)
                         TempStr = mvarParentMgr.AddLossItem(LossListItemIndex).GetDisplayName(2, ShowSourceLetter)
-                        .RENVEVIAListAdd(TempStr, LossListItemIndex)
+                        .AFTListAdd(TempStr, LossListItemIndex)
                     Next
                 Next
             Next
@@ -255,7 +255,7 @@ Friend Class CAddLossCategory
     ''' Categories not listed in the Select Case get only None. The first entry is selected after
     ''' binding.
     ''' </summary>
-    Public Sub FillGeometryComboForCategory(ByRef LocalCombo As RENVEVIAComboBox, Optional ByRef ShowAll As Boolean = False)
+    Public Sub FillGeometryComboForCategory(ByRef LocalCombo As AFTComboBox, Optional ByRef ShowAll As Boolean = False)
 
         If EXE_Mode Then
             On Error Resume Next
@@ -268,32 +268,32 @@ Friend Class CAddLossCategory
 
             If ShowAll Then
                 For GeometryTitle = CAddLoss.addlossGeometryEnum.addlossGeometryNone To 9
-                    .RENVEVIAListAdd(mvarParentMgr.GetGeometryTextFromNumber(GeometryTitle), GeometryTitle)
+                    .AFTListAdd(mvarParentMgr.GetGeometryTextFromNumber(GeometryTitle), GeometryTitle)
                 Next
             Else
-                .RENVEVIAListAdd(mvarParentMgr.GetGeometryTextFromNumber(CAddLoss.addlossGeometryEnum.addlossGeometryNone), 0)
+                .AFTListAdd(mvarParentMgr.GetGeometryTextFromNumber(CAddLoss.addlossGeometryEnum.addlossGeometryNone), 0)
                 Select Case CategoryType
                     Case CAddLoss.addlossCatEnum.addlossCatElbow
-                        .RENVEVIAListAdd(mvarParentMgr.GetGeometryTextFromNumber(CAddLoss.addlossGeometryEnum.addlossGeometryAngle), 1)
-                        .RENVEVIAListAdd(mvarParentMgr.GetGeometryTextFromNumber(CAddLoss.addlossGeometryEnum.addlossGeometryPipeSize), 9)
+                        .AFTListAdd(mvarParentMgr.GetGeometryTextFromNumber(CAddLoss.addlossGeometryEnum.addlossGeometryAngle), 1)
+                        .AFTListAdd(mvarParentMgr.GetGeometryTextFromNumber(CAddLoss.addlossGeometryEnum.addlossGeometryPipeSize), 9)
                     Case CAddLoss.addlossCatEnum.addlossCatValve
-                        .RENVEVIAListAdd(mvarParentMgr.GetGeometryTextFromNumber(CAddLoss.addlossGeometryEnum.addlossGeometryAngle), 1)
-                        .RENVEVIAListAdd(mvarParentMgr.GetGeometryTextFromNumber(CAddLoss.addlossGeometryEnum.addlossGeometryPctOpen), 2)
-                        .RENVEVIAListAdd(mvarParentMgr.GetGeometryTextFromNumber(CAddLoss.addlossGeometryEnum.addlossGeometryL_D), 4)
-                        .RENVEVIAListAdd(mvarParentMgr.GetGeometryTextFromNumber(CAddLoss.addlossGeometryEnum.addlossGeometryPipeSize), 9)
+                        .AFTListAdd(mvarParentMgr.GetGeometryTextFromNumber(CAddLoss.addlossGeometryEnum.addlossGeometryAngle), 1)
+                        .AFTListAdd(mvarParentMgr.GetGeometryTextFromNumber(CAddLoss.addlossGeometryEnum.addlossGeometryPctOpen), 2)
+                        .AFTListAdd(mvarParentMgr.GetGeometryTextFromNumber(CAddLoss.addlossGeometryEnum.addlossGeometryL_D), 4)
+                        .AFTListAdd(mvarParentMgr.GetGeometryTextFromNumber(CAddLoss.addlossGeometryEnum.addlossGeometryPipeSize), 9)
                     Case CAddLoss.addlossCatEnum.addlossCatChkValve
-                        .RENVEVIAListAdd(mvarParentMgr.GetGeometryTextFromNumber(CAddLoss.addlossGeometryEnum.addlossGeometryAngle), 1)
+                        .AFTListAdd(mvarParentMgr.GetGeometryTextFromNumber(CAddLoss.addlossGeometryEnum.addlossGeometryAngle), 1)
                     Case CAddLoss.addlossCatEnum.addlossCatOrifice
-                        .RENVEVIAListAdd(mvarParentMgr.GetGeometryTextFromNumber(CAddLoss.addlossGeometryEnum.addlossGeometryAreaRatio), 3)
+                        .AFTListAdd(mvarParentMgr.GetGeometryTextFromNumber(CAddLoss.addlossGeometryEnum.addlossGeometryAreaRatio), 3)
                     Case CAddLoss.addlossCatEnum.addlossCatEntExit
-                        .RENVEVIAListAdd(mvarParentMgr.GetGeometryTextFromNumber(CAddLoss.addlossGeometryEnum.addlossGeometryR_D), 5)
+                        .AFTListAdd(mvarParentMgr.GetGeometryTextFromNumber(CAddLoss.addlossGeometryEnum.addlossGeometryR_D), 5)
                     Case CAddLoss.addlossCatEnum.addlossCatOther
-                        .RENVEVIAListAdd(mvarParentMgr.GetGeometryTextFromNumber(CAddLoss.addlossGeometryEnum.addlossGeometryAreaRatio), 3)
+                        .AFTListAdd(mvarParentMgr.GetGeometryTextFromNumber(CAddLoss.addlossGeometryEnum.addlossGeometryAreaRatio), 3)
                 End Select
             End If
             .BindEnd()
-            If .RENVEVIAList.Count > 0 Then
-                .SelectedItem = .RENVEVIAList(0)
+            If .AFTList.Count > 0 Then
+                .SelectedItem = .AFTList(0)
             End If
         End With
 
@@ -458,7 +458,7 @@ Friend Class CAddLossCategory
 
     End Sub
 
-    Public Function FillLossSubTypeCombo(ByRef LocalCombo As RENVEVIAComboBox, ByRef LocalType As Integer, ByRef AddNoneText As Boolean) As Object
+    Public Function FillLossSubTypeCombo(ByRef LocalCombo As AFTComboBox, ByRef LocalType As Integer, ByRef AddNoneText As Boolean) As Object
         '-----------------------------------------------
         'purpose is to fill the sub type combo with the appropriate sub types.  If there
         '   are no sub types some of which have text, fill with None
@@ -474,19 +474,19 @@ Friend Class CAddLossCategory
         With LocalCombo
             .BindStart()
             If AddNoneText Then
-                .RENVEVIAListAdd("None", 0)
+                .AFTListAdd("None", 0)
             End If
             ' LocalType must be 1 to NumTypes. Each entry's data is its subtype index, so empty
             ' names leave gaps in the numbering. The "None" entry has data 0.
             For LossListSubType = 1 To mvarNumSubTypes(LocalType)
                 TempStr = mvarSubTypeName(LocalType, LossListSubType)
                 If Not EmptyString(TempStr) Then
-                    .RENVEVIAListAdd(TempStr, LossListSubType)
+                    .AFTListAdd(TempStr, LossListSubType)
                 End If
             Next
             .BindEnd()
-            If .RENVEVIAList.Count > 0 Then
-                .SelectedItem = .RENVEVIAList(0)
+            If .AFTList.Count > 0 Then
+                .SelectedItem = .AFTList(0)
             End If
         End With
 
@@ -576,25 +576,25 @@ Friend Class CAddLossCategory
     ''' Entry data is the type index, and "All Types" has data 0. This does not build the grouping,
     ''' so it lists no types until SetTypeInfo has run.
     ''' </summary>
-    Public Sub FillLossTypeCombo(ByRef LocalCombo As RENVEVIAComboBox, ByRef AddAllText As Boolean)
+    Public Sub FillLossTypeCombo(ByRef LocalCombo As AFTComboBox, ByRef AddAllText As Boolean)
         Dim TLPtr As Integer
 
         With LocalCombo
             .BindStart()
             If AddAllText Then
-                .RENVEVIAListAdd("All Types", 0)
+                .AFTListAdd("All Types", 0)
             End If
 
 
             'don't update combo.listindex as this will get events going
             '   and get us into trouble
             For TLPtr = 1 To mvarNumTypes
-                .RENVEVIAListAdd(mvarTypeName(TLPtr), TLPtr)
+                .AFTListAdd(mvarTypeName(TLPtr), TLPtr)
             Next
 
             'make sure to handle the user designated case withou type info
-            If .RENVEVIAList.Count = 0 Then
-                .RENVEVIAListAdd("User Type", 0)
+            If .AFTList.Count = 0 Then
+                .AFTListAdd("User Type", 0)
             End If
 
             .BindEnd()

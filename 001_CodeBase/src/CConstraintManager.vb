@@ -1373,9 +1373,9 @@ Friend Class CConstraintManager
 
     End Sub
 
-    Public Sub LoadConstraintList(ByRef SourceControl As RENVEVIAListBox, Optional ByRef ObjType As Integer = -2) 'Objtype method addedd Rev 702.11
+    Public Sub LoadConstraintList(ByRef SourceControl As AFTListBox, Optional ByRef ObjType As Integer = -2) 'Objtype method addedd Rev 702.11
         Dim SetIndex As Integer
-        Dim litem As RENVEVIAListItem ' Rev 1125
+        Dim litem As AFTListItem ' Rev 1125
 
         ' BindStart and BindEnd bracket the additions; items are appended to whatever the list
         ' already holds.
@@ -1384,28 +1384,28 @@ Friend Class CConstraintManager
             ' ObjType -2 lists every set. Any other value lists only sets with at least one
             ' parameter that IsValidConstraint accepts for that object type.
             If (ObjType = -2) Or IsRelevantConstraintSet(ObjType, mvarConstraintSet(SetIndex)) Then 'Objtype method added Rev 702.11
-                litem = New RENVEVIAListItem
+                litem = New AFTListItem
                 litem.Name = mvarConstraintSet(SetIndex).SetName
                 ' The item value is the set's current index. It must be refreshed after
                 ' DeleteConstraintSet, which shifts the indices of later sets.
                 litem.Value = SetIndex
-                SourceControl.RENVEVIAList.Add(litem)
+                SourceControl.AFTList.Add(litem)
             End If
         Next SetIndex
         SourceControl.BindEnd()
     End Sub
 
-    Public Sub LoadConstraintList(ByRef SourceControl As RENVEVIACheckedListBox, Optional ByRef ObjType As Integer = -2) 'Objtype method addedd Rev 702.11
+    Public Sub LoadConstraintList(ByRef SourceControl As AFTCheckedListBox, Optional ByRef ObjType As Integer = -2) 'Objtype method addedd Rev 702.11
         Dim SetIndex As Integer
-        Dim litem As RENVEVIAListItem ' Rev 1125
+        Dim litem As AFTListItem ' Rev 1125
 
         SourceControl.BindStart()
         For SetIndex = 1 To mvarNumConstraintSets
             If (ObjType = -2) Or IsRelevantConstraintSet(ObjType, mvarConstraintSet(SetIndex)) Then 'Objtype method added Rev 702.11
-                litem = New RENVEVIAListItem
+                litem = New AFTListItem
                 litem.Name = mvarConstraintSet(SetIndex).SetName
                 litem.Value = SetIndex
-                SourceControl.RENVEVIAList.Add(litem)
+                SourceControl.AFTList.Add(litem)
             End If
         Next SetIndex
         SourceControl.BindEnd()
@@ -1506,7 +1506,7 @@ Friend Class CConstraintManager
                 ' therefore skipped too.
                 If CheckDupConstraintSetName(ConsSetName) = True Then 'Rev 478
                     'UPGRADE_WARNING: Return value of function MsgBox has changed from Integer to MsgBoxResult with new statement 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="24EDBAA2-FAD9-4C79-B8D2-E74F68A7CC65"'
-                    Call MsgBox("Constraint Set: " & ConsSetName & " already exists.", MsgBoxStyle.Exclamation, RENVEVIAAppName)
+                    Call MsgBox("Constraint Set: " & ConsSetName & " already exists.", MsgBoxStyle.Exclamation, AFTAppName)
                     ' The parameter count follows the name on the header line. For a header
                     ' written as "Constraint Set 3= Main Line,2", two data lines follow.
                     Call GetIntegerData((strLineIn), IStart, Reserved0, NumConstraintParamsTemp, ErrFlag)

@@ -479,7 +479,7 @@ Friend Class CDatabaseObject
     'Database fields can have further constraints
     '**********************************************************************************
 	'6/29/00 Adding a string argument so that we can have either a passed filename, or by not passing the argument, it just uses the object property value
-	Public Sub FillDBSections_List(ByRef LocalList As RENVEVIAListBox, ByVal Flag As Integer, Optional ByVal FileName As String = "", Optional ByRef ShowComponentTypes As Boolean = False)
+	Public Sub FillDBSections_List(ByRef LocalList As AFTListBox, ByVal Flag As Integer, Optional ByVal FileName As String = "", Optional ByRef ShowComponentTypes As Boolean = False)
 		' Flag -2 lists every section with status 0 or higher except cost scale tables. Flag -1
 		' opens the file and lists each section whose heading is found. Flag 0 lists sections 1 to
 		' 10, Flag 1 lists 4 to 10, and Flag 2 lists 11 to 23. The two other FillDBSections
@@ -517,7 +517,7 @@ Friend Class CDatabaseObject
                 Select Case Flag
                     Case -2
                         If mvarFields(Index) >= 0 And Index <> dbFieldTypes.dbFieldScaleTables Then
-                            .RENVEVIAListAdd(GetDBListNames(Index), Index)
+                            .AFTListAdd(GetDBListNames(Index), Index)
                         End If
                     Case -1 'All header
                         DBSectionString = Me.GetDBSectionHeader(Index)
@@ -535,9 +535,9 @@ Friend Class CDatabaseObject
                                     FindHeading(CurrentFileNum, AllJctTypeObj.GetCustomHeader(CurrentPos), i, False, False)
                                     If i = 0 Then
                                         If ShowComponentTypes Then
-                                            .RENVEVIAListAdd(GetDBListNames(Index) & " - " & AllJctTypeObj.GetCustomHeader(CurrentPos), 200 + CurrentPos)
+                                            .AFTListAdd(GetDBListNames(Index) & " - " & AllJctTypeObj.GetCustomHeader(CurrentPos), 200 + CurrentPos)
                                         Else
-                                            .RENVEVIAListAdd(GetDBListNames(Index), Index)
+                                            .AFTListAdd(GetDBListNames(Index), Index)
                                             Exit For
                                         End If
                                     End If
@@ -546,7 +546,7 @@ Friend Class CDatabaseObject
                         Else
                             FindHeading(CurrentFileNum, DBSectionString, i, False, False)
                             If i = 0 Then
-                                .RENVEVIAListAdd(GetDBListNames(Index), Index)
+                                .AFTListAdd(GetDBListNames(Index), Index)
                             End If
                         End If
                     Case 0, 1
@@ -556,12 +556,12 @@ Friend Class CDatabaseObject
                             If Flag = 1 And Index <= 3 Then
                                 'skip, type 1 goes from 4  to NumUserCostMult
                             Else
-                                .RENVEVIAListAdd(GetDBListNames(Index), Index)
+                                .AFTListAdd(GetDBListNames(Index), Index)
                             End If
                         End If
                     Case 2
                         If Index >= dbFieldTypes.dbFieldComponentCost Then
-                            .RENVEVIAListAdd(GetDBListNames(Index), Index)
+                            .AFTListAdd(GetDBListNames(Index), Index)
                         End If
                 End Select
             Next Index
@@ -577,7 +577,7 @@ Friend Class CDatabaseObject
     ''' <summary>
     ''' Checked-list form of the list box routine above, with the same Flag meanings.
     ''' </summary>
-    Public Sub FillDBSections_List(ByRef LocalList As RENVEVIACheckedListBox, ByVal Flag As Integer, Optional ByVal FileName As String = "", Optional ByRef ShowComponentTypes As Boolean = False)
+    Public Sub FillDBSections_List(ByRef LocalList As AFTCheckedListBox, ByVal Flag As Integer, Optional ByVal FileName As String = "", Optional ByRef ShowComponentTypes As Boolean = False)
         If EXE_Mode Then
             On Error Resume Next
         End If
@@ -609,7 +609,7 @@ Friend Class CDatabaseObject
                 Select Case Flag
                     Case -2
                         If mvarFields(Index) >= 0 And Index <> dbFieldTypes.dbFieldScaleTables Then
-                            .RENVEVIAListAdd(GetDBListNames(Index), Index)
+                            .AFTListAdd(GetDBListNames(Index), Index)
                         End If
                     Case -1 'All header
                         DBSectionString = Me.GetDBSectionHeader(Index)
@@ -621,9 +621,9 @@ Friend Class CDatabaseObject
                                     FindHeading(CurrentFileNum, AllJctTypeObj.GetCustomHeader(CurrentPos), i, False, False)
                                     If i = 0 Then
                                         If ShowComponentTypes Then
-                                            .RENVEVIAListAdd(GetDBListNames(Index) & " - " & AllJctTypeObj.GetCustomHeader(CurrentPos), 200 + CurrentPos)
+                                            .AFTListAdd(GetDBListNames(Index) & " - " & AllJctTypeObj.GetCustomHeader(CurrentPos), 200 + CurrentPos)
                                         Else
-                                            .RENVEVIAListAdd(GetDBListNames(Index), Index)
+                                            .AFTListAdd(GetDBListNames(Index), Index)
                                             Exit For
                                         End If
                                     End If
@@ -632,7 +632,7 @@ Friend Class CDatabaseObject
                         Else
                             FindHeading(CurrentFileNum, DBSectionString, i, False, False)
                             If i = 0 Then
-                                .RENVEVIAListAdd(GetDBListNames(Index), Index)
+                                .AFTListAdd(GetDBListNames(Index), Index)
                             End If
                         End If
 
@@ -641,12 +641,12 @@ Friend Class CDatabaseObject
                             If Flag = 1 And Index <= 3 Then
                                 'skip, type 1 goes from 4  to NumUserCostMult
                             Else
-                                .RENVEVIAListAdd(GetDBListNames(Index), Index)
+                                .AFTListAdd(GetDBListNames(Index), Index)
                             End If
                         End If
                     Case 2
                         If Index >= dbFieldTypes.dbFieldComponentCost Then
-                            .RENVEVIAListAdd(GetDBListNames(Index), Index)
+                            .AFTListAdd(GetDBListNames(Index), Index)
                         End If
                 End Select
             Next Index
@@ -661,7 +661,7 @@ Friend Class CDatabaseObject
 	''' <summary>
 	''' Combo box form of FillDBSections_List, with the same Flag meanings.
 	''' </summary>
-	Public Sub FillDBSections_Combo(ByRef LocalCombo As RENVEVIAComboBox, ByVal Flag As Integer, Optional ByVal FileName As String = "", Optional ByRef ShowComponentTypes As Boolean = False)
+	Public Sub FillDBSections_Combo(ByRef LocalCombo As AFTComboBox, ByVal Flag As Integer, Optional ByVal FileName As String = "", Optional ByRef ShowComponentTypes As Boolean = False)
 		If EXE_Mode Then
 			On Error Resume Next
 		End If
@@ -693,7 +693,7 @@ Friend Class CDatabaseObject
 				Select Case Flag
 					Case -2
 						If mvarFields(Index) >= 0 And Index <> dbFieldTypes.dbFieldScaleTables Then
-							.RENVEVIAListAdd(GetDBListNames(Index), Index)
+							.AFTListAdd(GetDBListNames(Index), Index)
 						End If
 					Case -1 ' All header
 						DBSectionString = Me.GetDBSectionHeader(Index)
@@ -705,9 +705,9 @@ Friend Class CDatabaseObject
                                     FindHeading(CurrentFileNum, AllJctTypeObj.GetCustomHeader(CurrentPos), i, False, False)
                                     If i = 0 Then
                                         If ShowComponentTypes Then
-                                            .RENVEVIAListAdd(GetDBListNames(Index) & " - " & AllJctTypeObj.GetCustomHeader(CurrentPos), 200 + CurrentPos)
+                                            .AFTListAdd(GetDBListNames(Index) & " - " & AllJctTypeObj.GetCustomHeader(CurrentPos), 200 + CurrentPos)
                                         Else
-                                            .RENVEVIAListAdd(GetDBListNames(Index), 1)
+                                            .AFTListAdd(GetDBListNames(Index), 1)
                                             Exit For
                                         End If
                                     End If
@@ -716,7 +716,7 @@ Friend Class CDatabaseObject
                         Else
                         FindHeading(CurrentFileNum, DBSectionString, i, False, False)
                         If i = 0 Then
-                            .RENVEVIAListAdd(GetDBListNames(Index), Index)
+                            .AFTListAdd(GetDBListNames(Index), Index)
                         End If
                         End If
                     Case 0, 1
@@ -724,12 +724,12 @@ Friend Class CDatabaseObject
                             If Flag = 1 And Index <= 3 Then
                                 'skip, type 1 goes from 4  to NumUserCostMult
                             Else
-                                .RENVEVIAListAdd(GetDBListNames(Index), Index)
+                                .AFTListAdd(GetDBListNames(Index), Index)
                             End If
                         End If
                     Case 2
                         If Index >= dbFieldTypes.dbFieldComponentCost Then
-                            .RENVEVIAListAdd(GetDBListNames(Index), Index)
+                            .AFTListAdd(GetDBListNames(Index), Index)
                         End If
                 End Select
             Next Index
@@ -1076,7 +1076,7 @@ Friend Class CDatabaseObject
                             For jj = 1 To 29 'valid number of types - data count - excludes "Any"
 
                                 If IsJctTypeValidForApp(jj) Then
-                                    If InStr(ToUpperRENVEVIA(StringLine), ToUpperRENVEVIA(AllJctTypeObj.GetCustomHeader(jj)), CompareMethod.Binary) > 0 Then
+                                    If InStr(ToUpperAFT(StringLine), ToUpperAFT(AllJctTypeObj.GetCustomHeader(jj)), CompareMethod.Binary) > 0 Then
                                         Index = NumFields
                                         Exit For
                                     End If
@@ -1084,7 +1084,7 @@ Friend Class CDatabaseObject
                             Next jj
 
                         Else
-                            If InStr(ToUpperRENVEVIA(StringLine), ToUpperRENVEVIA(GetDBSectionHeader(NumFields)), CompareMethod.Binary) > 0 Then
+                            If InStr(ToUpperAFT(StringLine), ToUpperAFT(GetDBSectionHeader(NumFields)), CompareMethod.Binary) > 0 Then
                                 Index = NumFields
                                 Exit For
                             End If
@@ -1164,7 +1164,7 @@ Friend Class CDatabaseObject
                 Exit Function
             End If
         Next Index
-        If ToUpperRENVEVIA(mvarDescription) = ToUpperRENVEVIA(RENVEVIAAppName) & " LOCAL USER DATABASE" Then
+        If ToUpperAFT(mvarDescription) = ToUpperAFT(AFTAppName) & " LOCAL USER DATABASE" Then
             IsValidDBFile = True
             Exit Function
         End If
@@ -1318,7 +1318,7 @@ Friend Class CDatabaseObject
         CheckDBFileName = dbDesc
     End Function
 	
-    Public Sub SelectDBSections(ByRef LocalListBox As RENVEVIACheckedListBox)
+    Public Sub SelectDBSections(ByRef LocalListBox As AFTCheckedListBox)
         If EXE_Mode Then
             On Error Resume Next
         End If
@@ -1327,8 +1327,8 @@ Friend Class CDatabaseObject
         With LocalListBox
             ' Each item's Value is used as an index into the temp statuses, so it must be a
             ' section number from 1 to 23. Connected and Inactive both show as checked.
-            For Index = 0 To LocalListBox.RENVEVIAList.Count - 1
-                Value = LocalListBox.RENVEVIAList.Item(Index).Value
+            For Index = 0 To LocalListBox.AFTList.Count - 1
+                Value = LocalListBox.AFTList.Item(Index).Value
                 If mvarTempFields(Value) > 0 Then
                     .SetItemChecked(Index, True)
                 Else

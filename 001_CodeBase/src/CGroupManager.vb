@@ -278,7 +278,7 @@ kNextGroup:
     ''' Lists groups by name, with the group's index as the item value. The working group is left
     ''' out by name. A filter below 0 shows every type. A General filter also shows Fluid groups.
     ''' </summary>
-    Public Sub FillGroupNameList(ByRef LocalList As RENVEVIAListBox, Optional ByRef WorkingGroup As Integer = 0, Optional ByVal ShowOnlyGroupType As grouptypeEnum = grouptypeEnum.MultipleValues)
+    Public Sub FillGroupNameList(ByRef LocalList As AFTListBox, Optional ByRef WorkingGroup As Integer = 0, Optional ByVal ShowOnlyGroupType As grouptypeEnum = grouptypeEnum.MultipleValues)
         'fills the local list with the groups, except workging group
 
         Dim I As Integer
@@ -300,13 +300,13 @@ kNextGroup:
                             ' The integer result counts as True when it is nonzero, because Option
                             ' Strict is Off.
                             If mvarGroup(I).GetScenarioListIndex(ScenarioMgr.CurrentNumber) Then
-                                .RENVEVIAListAdd(mvarGroup(I).GroupName, I)
+                                .AFTListAdd(mvarGroup(I).GroupName, I)
                             End If
                         End If
                     Else
                         If ShowOnlyGroupType < 0 Or ShowOnlyGroupType = mvarGroup(I).GroupType Then
                             If mvarGroup(I).IsGroupInCurrentScenario Then
-                                .RENVEVIAListAdd(mvarGroup(I).GroupName, I)
+                                .AFTListAdd(mvarGroup(I).GroupName, I)
                             End If
                         End If
                     End If
@@ -318,7 +318,7 @@ kNextGroup:
             ' Selects the working group's sub-groups, matched by name.
             If WorkingGroup > 0 Then
                 For J = 1 To mvarGroup(WorkingGroup).NumSubGroups
-                    .RENVEVIAListSetSelectedItem(mvarGroup(WorkingGroup).SubGroupName(J).ToString(), True) 'sets the selected objects true for objects connected to this one
+                    .AFTListSetSelectedItem(mvarGroup(WorkingGroup).SubGroupName(J).ToString(), True) 'sets the selected objects true for objects connected to this one
                 Next J
             End If
 
@@ -330,7 +330,7 @@ kNextGroup:
     ''' Same filtering as the list box version, except the General branch tests
     ''' IsGroupInCurrentScenario. Sub-groups of the working group are checked instead of selected.
     ''' </summary>
-    Public Sub FillGroupNameList(ByRef LocalList As RENVEVIACheckedListBox, Optional ByRef WorkingGroup As Integer = 0, Optional ByVal ShowOnlyGroupType As grouptypeEnum = grouptypeEnum.MultipleValues)
+    Public Sub FillGroupNameList(ByRef LocalList As AFTCheckedListBox, Optional ByRef WorkingGroup As Integer = 0, Optional ByVal ShowOnlyGroupType As grouptypeEnum = grouptypeEnum.MultipleValues)
         'fills the Local list with the groups, except workging group
 
         Dim I As Integer
@@ -350,13 +350,13 @@ kNextGroup:
                     If ShowOnlyGroupType = grouptypeEnum.grouptypeGeneral Then
                         If mvarGroup(I).GroupType = grouptypeEnum.grouptypeGeneral Or mvarGroup(I).GroupType = grouptypeEnum.grouptypeFluid Then
                             If mvarGroup(I).IsGroupInCurrentScenario Then
-                                .RENVEVIAListAdd(mvarGroup(I).GroupName, I)
+                                .AFTListAdd(mvarGroup(I).GroupName, I)
                             End If
                         End If
                     Else
                         If ShowOnlyGroupType < 0 Or ShowOnlyGroupType = mvarGroup(I).GroupType Then
                             If mvarGroup(I).IsGroupInCurrentScenario Then
-                                .RENVEVIAListAdd(mvarGroup(I).GroupName, I)
+                                .AFTListAdd(mvarGroup(I).GroupName, I)
                             End If
                         End If
                     End If
@@ -367,7 +367,7 @@ kNextGroup:
             .ClearSelected()
             If WorkingGroup > 0 Then
                 For J = 1 To mvarGroup(WorkingGroup).NumSubGroups
-                    .RENVEVIAListSetCheckedItem(mvarGroup(WorkingGroup).SubGroupName(J).ToString()) 'sets the selected objects true for objects connected to this one
+                    .AFTListSetCheckedItem(mvarGroup(WorkingGroup).SubGroupName(J).ToString()) 'sets the selected objects true for objects connected to this one
                 Next J
             End If
 
@@ -378,7 +378,7 @@ kNextGroup:
     ''' <summary>
     ''' No type or scenario filter is applied here. Every group but the working group is added.
     ''' </summary>
-    Public Sub FillGroupNameCombo(ByRef LocalCombo As RENVEVIAComboBox, Optional ByRef WorkingGroup As Integer = 0)
+    Public Sub FillGroupNameCombo(ByRef LocalCombo As AFTComboBox, Optional ByRef WorkingGroup As Integer = 0)
         'fills the Local list with the groups, except workging group
         'sets the item for the current group (if connected)
 
@@ -396,12 +396,12 @@ kNextGroup:
             .BindStart()
             For I = 1 To mvarNumGroups
                 If mvarGroup(I).GroupName <> WorkingGroupName Then
-                    .RENVEVIAListAdd(mvarGroup(I).GroupName, I)
+                    .AFTListAdd(mvarGroup(I).GroupName, I)
                     If WorkingGroup > 0 Then
                         For J = 1 To mvarGroup(WorkingGroup).NumSubGroups
                             If mvarGroup(WorkingGroup).SubGroupName(J) = mvarGroup(I).GroupName Then
                                 .BindEnd()
-                                .SelectedItem = .RENVEVIAListGetIndex(mvarGroup(I).GroupName)
+                                .SelectedItem = .AFTListGetIndex(mvarGroup(I).GroupName)
                             End If
                         Next
                     End If

@@ -817,7 +817,7 @@ Friend Class CJctAreaChange
     ''' Each list item carries its jctachnglistItems code. Items already in the column list start
     ''' out checked.
     ''' </summary>
-    Public Sub FillJctTypeMDSelection(ByRef LocalList As RENVEVIACheckedListBox, ByRef InsertLineNum As Integer)
+    Public Sub FillJctTypeMDSelection(ByRef LocalList As AFTCheckedListBox, ByRef InsertLineNum As Integer)
         If EXE_Mode Then
             On Error Resume Next
         End If
@@ -826,32 +826,32 @@ Friend Class CJctAreaChange
 
         With LocalList
             InsertLineNum = InsertLineNum + 1
-            .RENVEVIAListInsert(InsertLineNum, "Area Change Type", jctachnglistItems.jctachnglistType)
+            .AFTListInsert(InsertLineNum, "Area Change Type", jctachnglistItems.jctachnglistType)
             InsertLineNum = InsertLineNum + 1
-            .RENVEVIAListInsert(InsertLineNum, "Geometry", jctachnglistItems.jctachnglistGeometry)
+            .AFTListInsert(InsertLineNum, "Geometry", jctachnglistItems.jctachnglistGeometry)
 
             InsertLineNum = InsertLineNum + 1
-            .RENVEVIAListInsert(InsertLineNum, "Angle", jctachnglistItems.jctachnglistAngle)
+            .AFTListInsert(InsertLineNum, "Angle", jctachnglistItems.jctachnglistAngle)
             InsertLineNum = InsertLineNum + 1
-            .RENVEVIAListInsert(InsertLineNum, "Loss Factor", jctachnglistItems.jctachnglistLossValue)
+            .AFTListInsert(InsertLineNum, "Loss Factor", jctachnglistItems.jctachnglistLossValue)
 
             InsertLineNum = InsertLineNum + 1
-            .RENVEVIAListInsert(InsertLineNum, "Base Area", jctachnglistItems.jctachnglistBaseArea)
+            .AFTListInsert(InsertLineNum, "Base Area", jctachnglistItems.jctachnglistBaseArea)
             InsertLineNum = InsertLineNum + 1
-            .RENVEVIAListInsert(InsertLineNum, "CdA", jctachnglistItems.jctachnglistCdA)
+            .AFTListInsert(InsertLineNum, "CdA", jctachnglistItems.jctachnglistCdA)
 
             ' The cost-database column is offered only when ComplexityLevel is below 100.
             If ComplexityLevel < 100 Then
                 InsertLineNum = InsertLineNum + 1
-                .RENVEVIAListInsert(InsertLineNum, "Cost Database", jctachnglistItems.jctachnglistCostDBDesc)
+                .AFTListInsert(InsertLineNum, "Cost Database", jctachnglistItems.jctachnglistCostDBDesc)
             End If
 
             .BindEnd()
         End With
 
         With LocalList
-            For index = 0 To .RENVEVIAList.Count - 1
-                If MDParamIndex(LocalList.RENVEVIAList(index).Value) > 0 Then
+            For index = 0 To .AFTList.Count - 1
+                If MDParamIndex(LocalList.AFTList(index).Value) > 0 Then
                     .SetItemChecked(index, True)
                 End If
             Next index

@@ -40,7 +40,7 @@ Partial Friend Class CJctCheckValve
     '************************************************************************************
     '*** Junction Type Definitiion Properties ***
 
-    Public Sub FillJctTypeMDSelection(ByRef LocalList As RENVEVIACheckedListBox, ByRef InsertLineNum As Integer)
+    Public Sub FillJctTypeMDSelection(ByRef LocalList As AFTCheckedListBox, ByRef InsertLineNum As Integer)
         ' In EXE_Mode a failing insert is skipped and the next statement runs, so the list can
         ' come out with fewer items than listed here.
         If EXE_Mode Then On Error Resume Next
@@ -49,49 +49,49 @@ Partial Friend Class CJctCheckValve
             ' InsertLineNum is ByRef and is advanced once per inserted item, so the caller
             ' continues inserting after the last item added here.
             InsertLineNum = InsertLineNum + 1
-            .RENVEVIAListInsert(InsertLineNum, "Special Condition", 101) 'Special Condition
+            .AFTListInsert(InsertLineNum, "Special Condition", 101) 'Special Condition
 
             If ShowTransientFeatures() Then
                 InsertLineNum = InsertLineNum + 1
-                .RENVEVIAListInsert(InsertLineNum, "Reopening Delta Pressure", 112)
+                .AFTListInsert(InsertLineNum, "Reopening Delta Pressure", 112)
             End If
 
             If ComplexityLevel < 100 Then
                 InsertLineNum = InsertLineNum + 1
-                .RENVEVIAListInsert(InsertLineNum, "Closure Velocity", 120)
+                .AFTListInsert(InsertLineNum, "Closure Velocity", 120)
             End If
 
             InsertLineNum = InsertLineNum + 1
-            .RENVEVIAListInsert(InsertLineNum, "Loss Model", 102) 'Loss type
+            .AFTListInsert(InsertLineNum, "Loss Model", 102) 'Loss type
             InsertLineNum = InsertLineNum + 1
-            .RENVEVIAListInsert(InsertLineNum, "Loss Value", 103) 'Loss value
+            .AFTListInsert(InsertLineNum, "Loss Value", 103) 'Loss value
             If ComplexityLevel < 100 Then
                 InsertLineNum = InsertLineNum + 1
-                .RENVEVIAListInsert(InsertLineNum, "Reference Density", 121) 'Reference Density
+                .AFTListInsert(InsertLineNum, "Reference Density", 121) 'Reference Density
                 InsertLineNum = InsertLineNum + 1
-                .RENVEVIAListInsert(InsertLineNum, "Base Area", 107)
+                .AFTListInsert(InsertLineNum, "Base Area", 107)
                 InsertLineNum = InsertLineNum + 1
-                .RENVEVIAListInsert(InsertLineNum, "Restricted Area", 106)
+                .AFTListInsert(InsertLineNum, "Restricted Area", 106)
             End If
 
             InsertLineNum = InsertLineNum + 1
-            .RENVEVIAListInsert(InsertLineNum, "Curve Fit Parameters", 104) 'Curve fit parameters
+            .AFTListInsert(InsertLineNum, "Curve Fit Parameters", 104) 'Curve fit parameters
             InsertLineNum = InsertLineNum + 1
-            .RENVEVIAListInsert(InsertLineNum, "Polynomial Constants", 105) 'Curve fit polynomial constants
+            .AFTListInsert(InsertLineNum, "Polynomial Constants", 105) 'Curve fit polynomial constants
 
             InsertLineNum = InsertLineNum + 1
-            .RENVEVIAListInsert(InsertLineNum, "FD", 113) 'FD
+            .AFTListInsert(InsertLineNum, "FD", 113) 'FD
             InsertLineNum = InsertLineNum + 1
-            .RENVEVIAListInsert(InsertLineNum, "FL", 114) 'FL
+            .AFTListInsert(InsertLineNum, "FL", 114) 'FL
 
             InsertLineNum = InsertLineNum + 1
-            .RENVEVIAListInsert(InsertLineNum, "Valve Diameter", 115) 'Valve Diameter
+            .AFTListInsert(InsertLineNum, "Valve Diameter", 115) 'Valve Diameter
 
             If IsAutomatedSizingUsedAny() Then
                 InsertLineNum = InsertLineNum + 1
-                .RENVEVIAListInsert(InsertLineNum, "Sizing Level", 108) 'Junction sizing constraints
+                .AFTListInsert(InsertLineNum, "Sizing Level", 108) 'Junction sizing constraints
                 InsertLineNum = InsertLineNum + 1
-                .RENVEVIAListInsert(InsertLineNum, "Cost Database", 111) 'Junction cost information
+                .AFTListInsert(InsertLineNum, "Cost Database", 111) 'Junction cost information
             End If
 
             ' Binding ends before the checking loop, so the items exist when SetItemChecked is
@@ -102,8 +102,8 @@ Partial Friend Class CJctCheckValve
 
         With LocalList
             Dim i As Integer
-            For i = 0 To .RENVEVIAList.Count - 1
-                Dim MItem As RENVEVIAListItem = LocalList.RENVEVIAList(i)
+            For i = 0 To .AFTList.Count - 1
+                Dim MItem As AFTListItem = LocalList.AFTList(i)
                 Dim TmpXlate As Integer = MItem.Value
                 ' Only items whose parameter index is above 0 are checked; 0 or less leaves the
                 ' item unchecked.

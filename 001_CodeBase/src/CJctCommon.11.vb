@@ -1,5 +1,5 @@
 Partial Friend Class CJctCommon
-    Private mGoJunction As New AFTDiagramJunction
+    Private mGoJunction As New RENVEVIADiagramJunction
 
     '  the following have new index i (1 - 3), units use Jct[PreferredUnits][XX]
     '   then value subscripted by value of i (1 - 3)

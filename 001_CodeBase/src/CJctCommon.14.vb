@@ -120,7 +120,7 @@ LinkGoPipes:
 		' Errors are skipped in this loop whatever EXE_Mode is.
 		On Error Resume Next
 		For i = 1 To NumberOfPipes
-			Dim PipeJunct As RENVEVIADiagramPipe
+			Dim PipeJunct As AFTDiagramPipe
 			PipeNumber = JUNCTION.GetNthPipeIndex(JctIndex, i, True)
 			PipeJunct = PipeObj(Math.Abs(PipeNumber)).GoPipe
 			If (PipeNumber < 0) Then

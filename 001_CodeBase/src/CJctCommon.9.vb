@@ -509,7 +509,7 @@ Partial Friend Class CJctCommon
     ''' LocalJctType. Initial temperature, database source and design alerts appear only below
     ''' Simple complexity.
     ''' </summary>
-    Public Sub FillMDSelection(ByRef LocalList As RENVEVIACheckedListBox, ByRef LocalJctType As Integer, ByRef NumCommon As Integer)
+    Public Sub FillMDSelection(ByRef LocalList As AFTCheckedListBox, ByRef LocalJctType As Integer, ByRef NumCommon As Integer)
 
         Dim CmnLast As Integer
 
@@ -519,31 +519,31 @@ Partial Friend Class CJctCommon
 
             .BindStart()
 
-            .RENVEVIAListAdd("Junction Name", eMDType.Name)
-            .RENVEVIAListAdd("Junction Defined", eMDType.Defined)
-            .RENVEVIAListAdd("Elevation", eMDType.Elevation)
-            .RENVEVIAListAdd("Design Factor", eMDType.LessDF)
-            .RENVEVIAListAdd("Initial Pressure", eMDType.InitPres)
+            .AFTListAdd("Junction Name", eMDType.Name)
+            .AFTListAdd("Junction Defined", eMDType.Defined)
+            .AFTListAdd("Elevation", eMDType.Elevation)
+            .AFTListAdd("Design Factor", eMDType.LessDF)
+            .AFTListAdd("Initial Pressure", eMDType.InitPres)
             If ComplexityLevel < eCompLevel.Simple Then
-                .RENVEVIAListAdd("Initial Temperature", eMDType.InitTemp)
+                .AFTListAdd("Initial Temperature", eMDType.InitTemp)
             End If
-            .RENVEVIAListAdd("Connected Pipes", eMDType.ConPipes)
+            .AFTListAdd("Connected Pipes", eMDType.ConPipes)
             If ComplexityLevel < eCompLevel.Simple Then
-                .RENVEVIAListAdd("Database Source", eMDType.SourceDB)
-                .RENVEVIAListAdd("Number of Design Alerts", eMDType.NumAlerts)
+                .AFTListAdd("Database Source", eMDType.SourceDB)
+                .AFTListAdd("Number of Design Alerts", eMDType.NumAlerts)
             End If
             ' CmnLast is the zero-based index of the last common data item, just ahead of the four
             ' display options. It is 5 at Simple complexity and higher, and 8 below it. The
             ' type-specific fill receives it.
-            CmnLast = .RENVEVIAList.Count - 1
-            .RENVEVIAListAdd("Show Number/Name", eMDType.LabelFormat)
-            .RENVEVIAListAdd("Show On Workspace", eMDType.WKSPVisable)
-            .RENVEVIAListAdd("Show In Output", eMDType.OutputVisable)
-            .RENVEVIAListAdd("Show On Visual Report", eMDType.VRVisable)
+            CmnLast = .AFTList.Count - 1
+            .AFTListAdd("Show Number/Name", eMDType.LabelFormat)
+            .AFTListAdd("Show On Workspace", eMDType.WKSPVisable)
+            .AFTListAdd("Show In Output", eMDType.OutputVisable)
+            .AFTListAdd("Show On Visual Report", eMDType.VRVisable)
 
             ' NumCommon counts every common entry including the display options: 10 at Simple
             ' complexity and higher, 13 below it.
-            NumCommon = .RENVEVIAList.Count
+            NumCommon = .AFTList.Count
 
             .BindEnd()
 

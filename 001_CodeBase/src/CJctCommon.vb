@@ -7,7 +7,7 @@ Imports DevExpress
 Partial Friend Class CJctCommon
 #Region " Variables "
 
-    Private _VRObject As AFTDiagramJunction
+    Private _VRObject As RENVEVIADiagramJunction
 	Public JctType As Integer
 
 	Private mvarNumber As Integer 'local copy
@@ -256,16 +256,16 @@ Partial Friend Class CJctCommon
 
 #End Region
 #Region " Basic "
-    Public Property VRObject() As AFTDiagramJunction
+    Public Property VRObject() As RENVEVIADiagramJunction
         Get
             VRObject = _VRObject
         End Get
-        Set(ByVal Value As AFTDiagramJunction)
+        Set(ByVal Value As RENVEVIADiagramJunction)
             _VRObject = Value
         End Set
     End Property
 
-    Public ReadOnly Property GoJunction() As AFTDiagramJunction
+    Public ReadOnly Property GoJunction() As RENVEVIADiagramJunction
         Get
             GoJunction = mGoJunction
         End Get

@@ -225,7 +225,7 @@ Partial Friend Class CJctControlValve
     ''' InsertLineNum holds the last line used. The item value is the parameter number used by
     ''' LoadJctTypeMDHeader and SetJctTypeMDParam.
     ''' </summary>
-    Public Sub FillJctTypeMDSelection(ByRef LocalList As RENVEVIACheckedListBox, ByRef InsertLineNum As Integer)
+    Public Sub FillJctTypeMDSelection(ByRef LocalList As AFTCheckedListBox, ByRef InsertLineNum As Integer)
         '--------------------------------------------------------------------------------------------------------------------
         If EXE_Mode Then On Error Resume Next
 
@@ -233,50 +233,50 @@ Partial Friend Class CJctControlValve
 
         With LocalList
             InsertLineNum = InsertLineNum + 1
-            .RENVEVIAListInsert(InsertLineNum, "Special Condition", 101)
+            .AFTListInsert(InsertLineNum, "Special Condition", 101)
             InsertLineNum = InsertLineNum + 1
-            .RENVEVIAListInsert(InsertLineNum, "Control Valve Type", 102)
+            .AFTListInsert(InsertLineNum, "Control Valve Type", 102)
             InsertLineNum = InsertLineNum + 1
-            .RENVEVIAListInsert(InsertLineNum, "Control Setting", 103)
+            .AFTListInsert(InsertLineNum, "Control Setting", 103)
             InsertLineNum = InsertLineNum + 1
-            .RENVEVIAListInsert(InsertLineNum, "Always Control", 132)
+            .AFTListInsert(InsertLineNum, "Always Control", 132)
             InsertLineNum = InsertLineNum + 1
-            .RENVEVIAListInsert(InsertLineNum, "Action On Failure", 104)
+            .AFTListInsert(InsertLineNum, "Action On Failure", 104)
             InsertLineNum = InsertLineNum + 1
-            .RENVEVIAListInsert(InsertLineNum, "Fully Open Loss", 105)
+            .AFTListInsert(InsertLineNum, "Fully Open Loss", 105)
             InsertLineNum = InsertLineNum + 1
-            .RENVEVIAListInsert(InsertLineNum, "Fully Open Xt", 105)
+            .AFTListInsert(InsertLineNum, "Fully Open Xt", 105)
             ' Open Percentage is offered only below complexity level 100.
             If ComplexityLevel < 100 Then
                 InsertLineNum = InsertLineNum + 1
-                .RENVEVIAListInsert(InsertLineNum, "Open Percentage", 107)
+                .AFTListInsert(InsertLineNum, "Open Percentage", 107)
             End If
             InsertLineNum = InsertLineNum + 1
-            .RENVEVIAListInsert(InsertLineNum, "Valve Diameter", 121)
+            .AFTListInsert(InsertLineNum, "Valve Diameter", 121)
             If COMPDATA.ShowTransientFeatures Then
                 InsertLineNum = InsertLineNum + 1
-                .RENVEVIAListInsert(InsertLineNum, "First Transient Data Exists", 122)
+                .AFTListInsert(InsertLineNum, "First Transient Data Exists", 122)
                 InsertLineNum = InsertLineNum + 1
-                .RENVEVIAListInsert(InsertLineNum, "Second Transient Data Exists", 123)
+                .AFTListInsert(InsertLineNum, "Second Transient Data Exists", 123)
                 InsertLineNum = InsertLineNum + 1
-                .RENVEVIAListInsert(InsertLineNum, "Absolute Transient Data", 126)
+                .AFTListInsert(InsertLineNum, "Absolute Transient Data", 126)
                 InsertLineNum = InsertLineNum + 1
-                .RENVEVIAListInsert(InsertLineNum, "Transient Special Condition", 127)
+                .AFTListInsert(InsertLineNum, "Transient Special Condition", 127)
                 InsertLineNum = InsertLineNum + 1
-                .RENVEVIAListInsert(InsertLineNum, "Repeat Transient", 128)
+                .AFTListInsert(InsertLineNum, "Repeat Transient", 128)
                 InsertLineNum = InsertLineNum + 1
-                .RENVEVIAListInsert(InsertLineNum, "Transient Start", 129)
+                .AFTListInsert(InsertLineNum, "Transient Start", 129)
                 InsertLineNum = InsertLineNum + 1
-                .RENVEVIAListInsert(InsertLineNum, "First Event", 130)
+                .AFTListInsert(InsertLineNum, "First Event", 130)
                 InsertLineNum = InsertLineNum + 1
-                .RENVEVIAListInsert(InsertLineNum, "Second Event", 131)
+                .AFTListInsert(InsertLineNum, "Second Event", 131)
             End If
             ' Sizing entries are offered only when automated sizing is used somewhere.
             If IsAutomatedSizingUsedAny() Then
                 InsertLineNum = InsertLineNum + 1
-                .RENVEVIAListInsert(InsertLineNum, "Sizing Level", 108)
+                .AFTListInsert(InsertLineNum, "Sizing Level", 108)
                 InsertLineNum = InsertLineNum + 1
-                .RENVEVIAListInsert(InsertLineNum, "Constraint List", 110)
+                .AFTListInsert(InsertLineNum, "Constraint List", 110)
             End If
             .BindEnd()
         End With
@@ -285,8 +285,8 @@ Partial Friend Class CJctControlValve
         ' parameter is already selected is checked, which restores the current selection in a
         ' freshly filled list.
         With LocalList
-            For Index = 0 To .RENVEVIAList.Count - 1
-                If MDParamIndex(.RENVEVIAList(Index).Value) > 0 Then .SetItemChecked(Index, True)
+            For Index = 0 To .AFTList.Count - 1
+                If MDParamIndex(.AFTList(Index).Value) > 0 Then .SetItemChecked(Index, True)
             Next Index
         End With
 

@@ -316,7 +316,7 @@ Friend Class CJctDeadEnd
         End With
     End Sub
 
-    Public Sub FillJctTypeMDSelection(ByRef LocalList As RENVEVIACheckedListBox, ByRef InsertLineNum As Integer)
+    Public Sub FillJctTypeMDSelection(ByRef LocalList As AFTCheckedListBox, ByRef InsertLineNum As Integer)
         Dim i As Integer
 
         If (EXE_Mode) Then On Error Resume Next
@@ -326,18 +326,18 @@ Friend Class CJctDeadEnd
             ' use.
             If IsAutomatedSizingUsedAny() Then
                 InsertLineNum = InsertLineNum + 1
-                .RENVEVIAListInsert(InsertLineNum, "Sizing Level", jctdeadendlistItems.jctdeadendlistOptFlag)
+                .AFTListInsert(InsertLineNum, "Sizing Level", jctdeadendlistItems.jctdeadendlistOptFlag)
                 InsertLineNum = InsertLineNum + 1
-                .RENVEVIAListInsert(InsertLineNum, "Cost Database", jctdeadendlistItems.jctdeadendlistCostDBDesc)
+                .AFTListInsert(InsertLineNum, "Cost Database", jctdeadendlistItems.jctdeadendlistCostDBDesc)
             End If
             .BindEnd()
         End With
 
 
         With LocalList
-            For i = 0 To .RENVEVIAList.Count - 1
+            For i = 0 To .AFTList.Count - 1
                 ' An item is checked when its ID is already in the MD list.
-                If Me.MDParamIndex(.RENVEVIAList(i).Value) > 0 Then
+                If Me.MDParamIndex(.AFTList(i).Value) > 0 Then
                     .SetItemChecked(i, True)
                 End If
             Next i

@@ -252,7 +252,7 @@ Partial Friend Class CJctHeatExch
     ''' InsertLineNum. Because InsertLineNum is ByRef, on return it holds the last line used, so the
     ''' caller can keep adding entries after these.
     ''' </summary>
-    Public Sub FillJctTypeMDSelection(ByRef LocalList As RENVEVIACheckedListBox,
+    Public Sub FillJctTypeMDSelection(ByRef LocalList As AFTCheckedListBox,
                                    ByRef InsertLineNum As Integer)
 
         If EXE_Mode Then On Error Resume Next
@@ -261,40 +261,40 @@ Partial Friend Class CJctHeatExch
 
         With LocalList
             InsertLineNum += 1
-            .RENVEVIAListInsert(InsertLineNum, "Heat Exchanger Type", PI.JunctionHeatExType_MDI)         'HEATEX_MD_TYPE
+            .AFTListInsert(InsertLineNum, "Heat Exchanger Type", PI.JunctionHeatExType_MDI)         'HEATEX_MD_TYPE
             InsertLineNum += 1
-            .RENVEVIAListInsert(InsertLineNum, "Loss Model", PI.JunctionHeatLossModel_MDI)              'HEATEX_MD_LOSSMODEL
+            .AFTListInsert(InsertLineNum, "Loss Model", PI.JunctionHeatLossModel_MDI)              'HEATEX_MD_LOSSMODEL
             InsertLineNum += 1
-            .RENVEVIAListInsert(InsertLineNum, "Loss Value", PI.JunctionHeatLoss_MDI)             'HEATEX_MD_DHG
+            .AFTListInsert(InsertLineNum, "Loss Value", PI.JunctionHeatLoss_MDI)             'HEATEX_MD_DHG
             InsertLineNum += 1
-            .RENVEVIAListInsert(InsertLineNum, "Base Area", PI.JunctionHeatAreaBase_MDI)       'HEATEX_MD_BASE_AREA
+            .AFTListInsert(InsertLineNum, "Base Area", PI.JunctionHeatAreaBase_MDI)       'HEATEX_MD_BASE_AREA
             ' In a single-line If, every statement after Then is conditional, including the
             ' increment. If this were split across lines, InsertLineNum would advance even when
             ' the item is skipped.
-            If ComplexityLevel < 100 Then InsertLineNum += 1 : .RENVEVIAListInsert(InsertLineNum, "Reference Density", PI.JunctionHeatRefDens_MDI)             'HEATEX_MD_DHF
+            If ComplexityLevel < 100 Then InsertLineNum += 1 : .AFTListInsert(InsertLineNum, "Reference Density", PI.JunctionHeatRefDens_MDI)             'HEATEX_MD_DHF
             InsertLineNum += 1
-            .RENVEVIAListInsert(InsertLineNum, "Curve Fit Parameters", PI.JunctionHeatLossInd_MDI)       'HEATEX_MD_DHG_IND_VAR
+            .AFTListInsert(InsertLineNum, "Curve Fit Parameters", PI.JunctionHeatLossInd_MDI)       'HEATEX_MD_DHG_IND_VAR
             InsertLineNum += 1
-            .RENVEVIAListInsert(InsertLineNum, "Polynomial Constants", PI.JunctionHeatLossConst_MDI)       'HEATEX_MD_POLYNOMIAL
+            .AFTListInsert(InsertLineNum, "Polynomial Constants", PI.JunctionHeatLossConst_MDI)       'HEATEX_MD_POLYNOMIAL
             ' These parameters are only offered when ComplexityLevel is below 100.
-            If ComplexityLevel < 100 Then InsertLineNum += 1 : .RENVEVIAListInsert(InsertLineNum, "Heat Rate", PI.JunctionHeatRate_MDI)                  'HEATEX_HEATRATE
-            If ComplexityLevel < 100 Then InsertLineNum += 1 : .RENVEVIAListInsert(InsertLineNum, "Discharge Temperature", PI.JunctionHeatTDIS_MDI)        'HEATEX_TDIS
-            If ComplexityLevel < 100 Then InsertLineNum += 1 : .RENVEVIAListInsert(InsertLineNum, "Heat Rate Variable", PI.JunctionHeatVariable_MDI) 'HEATEX_HEATRATEVAR
-            If ComplexityLevel < 100 Then InsertLineNum += 1 : .RENVEVIAListInsert(InsertLineNum, "Temperature Rise", PI.JunctionHeatDT_MDI)      'HEATEX_DELTAT
-            If ComplexityLevel < 100 Then InsertLineNum += 1 : .RENVEVIAListInsert(InsertLineNum, "Enthalpy Rise", PI.JunctionHeatDH_MDI)      'HEATEX_DELTAH
-            If ComplexityLevel < 100 Then InsertLineNum += 1 : .RENVEVIAListInsert(InsertLineNum, "Heat Transfer Area", PI.JunctionHeatTranArea_MDI)  'HEATEX_HEATTRANSFERAREA
-            If ComplexityLevel < 100 Then InsertLineNum += 1 : .RENVEVIAListInsert(InsertLineNum, "Overall U", PI.JunctionHeatOverallU_MDI)      'HEATEX_OVERALLU
-            If ComplexityLevel < 100 Then InsertLineNum += 1 : .RENVEVIAListInsert(InsertLineNum, "2nd Flow Rate", PI.JunctionHeatFlow2_MDI)        'HEATEX_MDOT2
-            If ComplexityLevel < 100 Then InsertLineNum += 1 : .RENVEVIAListInsert(InsertLineNum, "2nd Inlet Temperature", PI.JunctionHeatTemp2_MDI) 'HEATEX_TEMPIN2
-            If ComplexityLevel < 100 Then InsertLineNum += 1 : .RENVEVIAListInsert(InsertLineNum, "2nd Specific Heat", PI.JunctionHeatCp2_MDI)      'HEATEX_CP2
-            If ComplexityLevel < 100 Then InsertLineNum += 1 : .RENVEVIAListInsert(InsertLineNum, "Design Factor Heat Transfer", PI.JunctionHeatTranFac_MDI) 'HEATEX_DFHT
+            If ComplexityLevel < 100 Then InsertLineNum += 1 : .AFTListInsert(InsertLineNum, "Heat Rate", PI.JunctionHeatRate_MDI)                  'HEATEX_HEATRATE
+            If ComplexityLevel < 100 Then InsertLineNum += 1 : .AFTListInsert(InsertLineNum, "Discharge Temperature", PI.JunctionHeatTDIS_MDI)        'HEATEX_TDIS
+            If ComplexityLevel < 100 Then InsertLineNum += 1 : .AFTListInsert(InsertLineNum, "Heat Rate Variable", PI.JunctionHeatVariable_MDI) 'HEATEX_HEATRATEVAR
+            If ComplexityLevel < 100 Then InsertLineNum += 1 : .AFTListInsert(InsertLineNum, "Temperature Rise", PI.JunctionHeatDT_MDI)      'HEATEX_DELTAT
+            If ComplexityLevel < 100 Then InsertLineNum += 1 : .AFTListInsert(InsertLineNum, "Enthalpy Rise", PI.JunctionHeatDH_MDI)      'HEATEX_DELTAH
+            If ComplexityLevel < 100 Then InsertLineNum += 1 : .AFTListInsert(InsertLineNum, "Heat Transfer Area", PI.JunctionHeatTranArea_MDI)  'HEATEX_HEATTRANSFERAREA
+            If ComplexityLevel < 100 Then InsertLineNum += 1 : .AFTListInsert(InsertLineNum, "Overall U", PI.JunctionHeatOverallU_MDI)      'HEATEX_OVERALLU
+            If ComplexityLevel < 100 Then InsertLineNum += 1 : .AFTListInsert(InsertLineNum, "2nd Flow Rate", PI.JunctionHeatFlow2_MDI)        'HEATEX_MDOT2
+            If ComplexityLevel < 100 Then InsertLineNum += 1 : .AFTListInsert(InsertLineNum, "2nd Inlet Temperature", PI.JunctionHeatTemp2_MDI) 'HEATEX_TEMPIN2
+            If ComplexityLevel < 100 Then InsertLineNum += 1 : .AFTListInsert(InsertLineNum, "2nd Specific Heat", PI.JunctionHeatCp2_MDI)      'HEATEX_CP2
+            If ComplexityLevel < 100 Then InsertLineNum += 1 : .AFTListInsert(InsertLineNum, "Design Factor Heat Transfer", PI.JunctionHeatTranFac_MDI) 'HEATEX_DFHT
             ' The sizing entries are only listed when automated sizing is in use, matching the two
             ' sizing cases in the header code.
             If IsAutomatedSizingUsedAny() Then
                 InsertLineNum += 1
-                .RENVEVIAListInsert(InsertLineNum, "Sizing Level", PI.JunctionAutoSizeLevel_MDI)
+                .AFTListInsert(InsertLineNum, "Sizing Level", PI.JunctionAutoSizeLevel_MDI)
                 InsertLineNum += 1
-                .RENVEVIAListInsert(InsertLineNum, "Cost Database", PI.JunctionAutoSizeCostDB_MDI)
+                .AFTListInsert(InsertLineNum, "Cost Database", PI.JunctionAutoSizeCostDB_MDI)
             End If
             ' Called once, after all the entries for this junction type have been inserted.
             .BindEnd()
@@ -304,8 +304,8 @@ Partial Friend Class CJctHeatExch
         With LocalList
             ' Goes through every line in the list, including lines the caller added, and ticks
             ' each one whose value is already among the chosen parameters.
-            For LineNum = 0 To .RENVEVIAList.Count - 1
-                If MDParamIndex(.RENVEVIAList(LineNum).Value) > 0 Then .SetItemChecked(LineNum, True)
+            For LineNum = 0 To .AFTList.Count - 1
+                If MDParamIndex(.AFTList(LineNum).Value) > 0 Then .SetItemChecked(LineNum, True)
             Next LineNum
         End With
 

@@ -346,7 +346,7 @@ Partial Friend Class CJctReliefValve
 
     '************************************************************
 
-    Public Sub FillJctTypeMDSelection(ByRef LocalList As RENVEVIACheckedListBox, ByRef InsertLineNum As Integer)
+    Public Sub FillJctTypeMDSelection(ByRef LocalList As AFTCheckedListBox, ByRef InsertLineNum As Integer)
 
         Dim Indx As Integer
 
@@ -356,47 +356,47 @@ Partial Friend Class CJctReliefValve
             ' the position of the last item added, so further items can be appended after this
             ' block.
             InsertLineNum = InsertLineNum + 1
-            .RENVEVIAListInsert(InsertLineNum, "Special Condition", 101)
+            .AFTListInsert(InsertLineNum, "Special Condition", 101)
 
             InsertLineNum = InsertLineNum + 1
-            .RENVEVIAListInsert(InsertLineNum, "Valve Type", 106)
+            .AFTListInsert(InsertLineNum, "Valve Type", 106)
             InsertLineNum = InsertLineNum + 1
-            .RENVEVIAListInsert(InsertLineNum, "Exit Pressure", 108)
+            .AFTListInsert(InsertLineNum, "Exit Pressure", 108)
             InsertLineNum = InsertLineNum + 1
-            .RENVEVIAListInsert(InsertLineNum, "Constant Backpressure", 125)
+            .AFTListInsert(InsertLineNum, "Constant Backpressure", 125)
             InsertLineNum = InsertLineNum + 1
-            .RENVEVIAListInsert(InsertLineNum, "Set Pressure", 107)
+            .AFTListInsert(InsertLineNum, "Set Pressure", 107)
             ' Remote Sensing is offered only when ComplexityLevel is below 100, so a saved
             ' selection of 130 can be stored without a matching list item.
             If ComplexityLevel < 100 Then
                 InsertLineNum = InsertLineNum + 1
-                .RENVEVIAListInsert(InsertLineNum, "Remote Sensing", 130)
+                .AFTListInsert(InsertLineNum, "Remote Sensing", 130)
             End If
             InsertLineNum = InsertLineNum + 1
-            .RENVEVIAListInsert(InsertLineNum, "Loss Model", 102)
+            .AFTListInsert(InsertLineNum, "Loss Model", 102)
             InsertLineNum = InsertLineNum + 1
-            .RENVEVIAListInsert(InsertLineNum, "Loss Value", 103)
+            .AFTListInsert(InsertLineNum, "Loss Value", 103)
             InsertLineNum = InsertLineNum + 1
-            .RENVEVIAListInsert(InsertLineNum, "Xt or CdA", 109)
+            .AFTListInsert(InsertLineNum, "Xt or CdA", 109)
             InsertLineNum = InsertLineNum + 1
-            .RENVEVIAListInsert(InsertLineNum, "FD", 115)
+            .AFTListInsert(InsertLineNum, "FD", 115)
             InsertLineNum = InsertLineNum + 1
-            .RENVEVIAListInsert(InsertLineNum, "FL", 116)
+            .AFTListInsert(InsertLineNum, "FL", 116)
             InsertLineNum = InsertLineNum + 1
-            .RENVEVIAListInsert(InsertLineNum, "Valve Diameter", 117)
+            .AFTListInsert(InsertLineNum, "Valve Diameter", 117)
             InsertLineNum = InsertLineNum + 1
-            .RENVEVIAListInsert(InsertLineNum, "Base Area", 110)
+            .AFTListInsert(InsertLineNum, "Base Area", 110)
             InsertLineNum = InsertLineNum + 1
-            .RENVEVIAListInsert(InsertLineNum, "Curve Fit Parameters", 104)
+            .AFTListInsert(InsertLineNum, "Curve Fit Parameters", 104)
             InsertLineNum = InsertLineNum + 1
-            .RENVEVIAListInsert(InsertLineNum, "Polynomial Constants", 105)
+            .AFTListInsert(InsertLineNum, "Polynomial Constants", 105)
 
             ' The sizing and cost items appear only when automated sizing is in use somewhere.
             If (IsAutomatedSizingUsedAny() = True) Then
                 InsertLineNum = InsertLineNum + 1
-                .RENVEVIAListInsert(InsertLineNum, "Sizing Level", 111)
+                .AFTListInsert(InsertLineNum, "Sizing Level", 111)
                 InsertLineNum = InsertLineNum + 1
-                .RENVEVIAListInsert(InsertLineNum, "Cost Database", 114)
+                .AFTListInsert(InsertLineNum, "Cost Database", 114)
             End If
 
             .BindEnd()
@@ -405,8 +405,8 @@ Partial Friend Class CJctReliefValve
             ' Checks are applied after all inserts and BindEnd, so indices refer to the final
             ' list. The loop covers the whole list, including items the caller inserted earlier,
             ' and checks any item whose Value is in the stored selection.
-            For Indx = 0 To .RENVEVIAList.Count - 1
-                If MDParamIndex(LocalList.RENVEVIAList(Indx).Value) > 0 Then
+            For Indx = 0 To .AFTList.Count - 1
+                If MDParamIndex(LocalList.AFTList(Indx).Value) > 0 Then
                     .SetItemChecked(Indx, True)
                 End If
             Next Indx

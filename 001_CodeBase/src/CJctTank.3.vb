@@ -223,35 +223,35 @@ Partial Friend Class CJctTank
     ''' The codes given here must match the cases in FillJctTypeMDGrid. InsertLineNum is passed
     ''' ByRef and left on the last line inserted, so the caller can keep adding after it.
     ''' </summary>
-    Public Sub FillJctTypeMDSelection(ByRef LocalList As RENVEVIACheckedListBox, ByRef InsertLineNum As Integer)
+    Public Sub FillJctTypeMDSelection(ByRef LocalList As AFTCheckedListBox, ByRef InsertLineNum As Integer)
 
         Dim J As Integer
 
         If EXE_Mode Then On Error Resume Next
 
         With LocalList
-            InsertLineNum += 1 : .RENVEVIAListInsert(InsertLineNum, "Fluid Name", 110)
-            InsertLineNum += 1 : .RENVEVIAListInsert(InsertLineNum, "Pressure", 103)
-            InsertLineNum += 1 : .RENVEVIAListInsert(InsertLineNum, "Temperature", 105)
-            InsertLineNum += 1 : .RENVEVIAListInsert(InsertLineNum, "Balance Energy", 106)
-            InsertLineNum += 1 : .RENVEVIAListInsert(InsertLineNum, "Balance Concentration", 107)
-            InsertLineNum += 1 : .RENVEVIAListInsert(InsertLineNum, "Pipe K Factors", 108)
+            InsertLineNum += 1 : .AFTListInsert(InsertLineNum, "Fluid Name", 110)
+            InsertLineNum += 1 : .AFTListInsert(InsertLineNum, "Pressure", 103)
+            InsertLineNum += 1 : .AFTListInsert(InsertLineNum, "Temperature", 105)
+            InsertLineNum += 1 : .AFTListInsert(InsertLineNum, "Balance Energy", 106)
+            InsertLineNum += 1 : .AFTListInsert(InsertLineNum, "Balance Concentration", 107)
+            InsertLineNum += 1 : .AFTListInsert(InsertLineNum, "Pipe K Factors", 108)
 
             If ShowTransientFeatures() Then
-                InsertLineNum += 1 : .RENVEVIAListInsert(InsertLineNum, "First Transient Data Exists", 122)
-                InsertLineNum += 1 : .RENVEVIAListInsert(InsertLineNum, "Second Transient Data Exists", 123)
-                InsertLineNum += 1 : .RENVEVIAListInsert(InsertLineNum, "Absolute Transient Data", 124)
-                InsertLineNum += 1 : .RENVEVIAListInsert(InsertLineNum, "Transient Special Condition", 125)
-                InsertLineNum += 1 : .RENVEVIAListInsert(InsertLineNum, "Repeat Transient", 126)
-                InsertLineNum += 1 : .RENVEVIAListInsert(InsertLineNum, "Transient Start", 127)
-                InsertLineNum += 1 : .RENVEVIAListInsert(InsertLineNum, "First Event", 128)
-                InsertLineNum += 1 : .RENVEVIAListInsert(InsertLineNum, "Second Event", 129)
+                InsertLineNum += 1 : .AFTListInsert(InsertLineNum, "First Transient Data Exists", 122)
+                InsertLineNum += 1 : .AFTListInsert(InsertLineNum, "Second Transient Data Exists", 123)
+                InsertLineNum += 1 : .AFTListInsert(InsertLineNum, "Absolute Transient Data", 124)
+                InsertLineNum += 1 : .AFTListInsert(InsertLineNum, "Transient Special Condition", 125)
+                InsertLineNum += 1 : .AFTListInsert(InsertLineNum, "Repeat Transient", 126)
+                InsertLineNum += 1 : .AFTListInsert(InsertLineNum, "Transient Start", 127)
+                InsertLineNum += 1 : .AFTListInsert(InsertLineNum, "First Event", 128)
+                InsertLineNum += 1 : .AFTListInsert(InsertLineNum, "Second Event", 129)
             End If
 
             If Not IsAutomatedSizingUsedAny() Then
             Else
-                InsertLineNum += 1 : .RENVEVIAListInsert(InsertLineNum, "Sizing Level", 112)
-                InsertLineNum += 1 : .RENVEVIAListInsert(InsertLineNum, "Cost Database", 113)
+                InsertLineNum += 1 : .AFTListInsert(InsertLineNum, "Sizing Level", 112)
+                InsertLineNum += 1 : .AFTListInsert(InsertLineNum, "Cost Database", 113)
             End If
             .BindEnd()
         End With
@@ -259,8 +259,8 @@ Partial Friend Class CJctTank
         With LocalList
             ' Walks every item in the list, including items inserted before this call, and checks
             ' each one whose code is already selected.
-            For J = 0 To .RENVEVIAList.Count - 1
-                If MDParamIndex(LocalList.RENVEVIAList(J).Value) > 0 Then .SetItemChecked(J, True)
+            For J = 0 To .AFTList.Count - 1
+                If MDParamIndex(LocalList.AFTList(J).Value) > 0 Then .SetItemChecked(J, True)
             Next J
         End With
 

@@ -174,7 +174,7 @@ Friend Class CMatInsThermalProps
                             ' This message is shown once per distinct material because entries are
                             ' reused. The zeroed constants make Conductivity return 0.
                             msg = "No thermal conductivity data exists for the " + .Name + " pipe material. Without this data, the heat transfer calculations will not be completely accurate. Please enter the appropriate values in the Pipe Material Database or in the pipes directly."
-                            MsgBox(msg, vbOKOnly, RENVEVIAAppName)
+                            MsgBox(msg, vbOKOnly, AFTAppName)
                             For i = 1 To mvarNumConductivityCurveFitConsts(mvarNumThermalProps)
                                 mvarConductivityCurveFitConstant(i - 1, mvarNumThermalProps) = 0
                             Next i

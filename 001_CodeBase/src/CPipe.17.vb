@@ -75,7 +75,7 @@ Partial Friend Class CPipe
 
         ' A new link is built rather than reversing the old one in place, and the back-reference
         ' to this pipe is set straight away.
-        mGoPipe = New RENVEVIADiagramPipe("")
+        mGoPipe = New AFTDiagramPipe("")
 
         mGoPipe.RENVEVIAPipe = Me
 

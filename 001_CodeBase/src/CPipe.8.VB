@@ -61,7 +61,7 @@ Partial Friend Class CPipe
         If iUsed > 0 Then IsCostDBUsed = True Else IsCostDBUsed = False
     End Function
 
-    Public Sub ShowSpecWindowStatus(ByRef LocalListBox As RENVEVIAListBox)
+    Public Sub ShowSpecWindowStatus(ByRef LocalListBox As AFTListBox)
         Const DataSizeMax As Short = 100
         Const SkipNonSelected As Boolean = True
         Dim PropertyString(DataSizeMax) As String
@@ -93,10 +93,10 @@ Partial Friend Class CPipe
             .BindStart()
 
             If NumberUndefinedProperties = 0 Then
-                .RENVEVIAListAdd("   " & Trim$(PropertyString(0)), -1)
+                .AFTListAdd("   " & Trim$(PropertyString(0)), -1)
             Else
                 For i = 1 To NumberUndefinedProperties
-                    .RENVEVIAListAdd(Format$(i, " #0") & ")   " & Trim$(PropertyString(i)), -1)
+                    .AFTListAdd(Format$(i, " #0") & ")   " & Trim$(PropertyString(i)), -1)
                 Next
             End If
 
@@ -520,101 +520,101 @@ Partial Friend Class CPipe
     End Function
     Public Sub ClearAllDesignLimits_DEAD()
     End Sub
-    Public Sub FillMDSelection(ByRef LocalList As RENVEVIACheckedListBox)
+    Public Sub FillMDSelection(ByRef LocalList As AFTCheckedListBox)
         Dim i As Integer
 
         If EXE_Mode Then On Error Resume Next
 
         With LocalList
             .BindStart()
-            .RENVEVIAListAdd("Name", SELPROPCODE.SP_NAME)
+            .AFTListAdd("Name", SELPROPCODE.SP_NAME)
 
-            .RENVEVIAListAdd("Pipe Defined", SELPROPCODE.SP_DEFSTATUS)
+            .AFTListAdd("Pipe Defined", SELPROPCODE.SP_DEFSTATUS)
 
-            .RENVEVIAListAdd("Length", SELPROPCODE.SP_LENGTH)
+            .AFTListAdd("Length", SELPROPCODE.SP_LENGTH)
 
-            .RENVEVIAListAdd("Hydraulic Diameter", SELPROPCODE.SP_DIAMETER)
+            .AFTListAdd("Hydraulic Diameter", SELPROPCODE.SP_DIAMETER)
 
-            .RENVEVIAListAdd("Roughness", SELPROPCODE.SP_ROUGHNESS)
+            .AFTListAdd("Roughness", SELPROPCODE.SP_ROUGHNESS)
 
             Select Case COMPDATA.SystemData.AltLossFactorMethod
                 Case alternateLossMethodEnum.alternateLossMethodEquivLength_English, alternateLossMethodEnum.alternateLossMethodEquivLength_Metric
-                    .RENVEVIAListAdd("Added Equivalent Length", SELPROPCODE.SP_ADDLOSS_K)
+                    .AFTListAdd("Added Equivalent Length", SELPROPCODE.SP_ADDLOSS_K)
                 Case Else
-                    .RENVEVIAListAdd("Losses (K)", SELPROPCODE.SP_ADDLOSS_K)
+                    .AFTListAdd("Losses (K)", SELPROPCODE.SP_ADDLOSS_K)
             End Select
 
-            .RENVEVIAListAdd("Design Factor", SELPROPCODE.SP_DESFACTOR)
+            .AFTListAdd("Design Factor", SELPROPCODE.SP_DESFACTOR)
 
-            .RENVEVIAListAdd("Design Factor For Losses", SELPROPCODE.SP_DESFACTOR_LOSSES)
+            .AFTListAdd("Design Factor For Losses", SELPROPCODE.SP_DESFACTOR_LOSSES)
 
             If ComplexityLevel < 100 Then
-                .RENVEVIAListAdd("Design Factor Heat Transfer", SELPROPCODE.SP_DESFACTOR_HEATTRANSFER)
+                .AFTListAdd("Design Factor Heat Transfer", SELPROPCODE.SP_DESFACTOR_HEATTRANSFER)
             End If
 
             If ComplexityLevel < 100 Then
-                .RENVEVIAListAdd("Scaling Factor", SELPROPCODE.SP_SCALINGFACTOR)
-                .RENVEVIAListAdd("Scaled Hydraulic Diameter", SELPROPCODE.SP_EQUIVALENT_DIAMETER)
-                .RENVEVIAListAdd("Number Parallel Pipes", SELPROPCODE.SP_NUMPARALLELCONNDUITS)
+                .AFTListAdd("Scaling Factor", SELPROPCODE.SP_SCALINGFACTOR)
+                .AFTListAdd("Scaled Hydraulic Diameter", SELPROPCODE.SP_EQUIVALENT_DIAMETER)
+                .AFTListAdd("Number Parallel Pipes", SELPROPCODE.SP_NUMPARALLELCONNDUITS)
             End If
 
-            .RENVEVIAListAdd("Initial Flow", SELPROPCODE.SP_FLOW)
+            .AFTListAdd("Initial Flow", SELPROPCODE.SP_FLOW)
 
-            .RENVEVIAListAdd("Connected Junctions", SELPROPCODE.SP_JUNCLABELS)
+            .AFTListAdd("Connected Junctions", SELPROPCODE.SP_JUNCLABELS)
 
-            .RENVEVIAListAdd("Geometry", SELPROPCODE.SP_GEOMETRY)
-            .RENVEVIAListAdd("Material", SELPROPCODE.SP_MATERIALNAME)
-            .RENVEVIAListAdd("Size", SELPROPCODE.SP_SIZENAME)
-            .RENVEVIAListAdd("Type", SELPROPCODE.SP_TYPENAME)
+            .AFTListAdd("Geometry", SELPROPCODE.SP_GEOMETRY)
+            .AFTListAdd("Material", SELPROPCODE.SP_MATERIALNAME)
+            .AFTListAdd("Size", SELPROPCODE.SP_SIZENAME)
+            .AFTListAdd("Type", SELPROPCODE.SP_TYPENAME)
 
             If ComplexityLevel < 100 Then
-                .RENVEVIAListAdd("HT Model/Thermal Boundary", SELPROPCODE.SP_HTMODELBOUNDARYTYPE)
-                .RENVEVIAListAdd("Ambient Temperature", SELPROPCODE.SP_AMBIENTTEMP)
-                .RENVEVIAListAdd("Heat Flux/Rate", SELPROPCODE.SP_HEATFLUXHEATRATE)
+                .AFTListAdd("HT Model/Thermal Boundary", SELPROPCODE.SP_HTMODELBOUNDARYTYPE)
+                .AFTListAdd("Ambient Temperature", SELPROPCODE.SP_AMBIENTTEMP)
+                .AFTListAdd("Heat Flux/Rate", SELPROPCODE.SP_HEATFLUXHEATRATE)
                 If OUTPUT.IsHeatTransferModeled() Then
-                    .RENVEVIAListAdd("Heat Transfer Resistance Data", SELPROPCODE.SP_INSUL_DATA)
+                    .AFTListAdd("Heat Transfer Resistance Data", SELPROPCODE.SP_INSUL_DATA)
                 Else
-                    .RENVEVIAListAdd("Insulation Data", SELPROPCODE.SP_INSUL_DATA)
+                    .AFTListAdd("Insulation Data", SELPROPCODE.SP_INSUL_DATA)
                 End If
             End If
 
-            .RENVEVIAListAdd("Outer Pipe ID", SPROPCRITDIAM)
-            .RENVEVIAListAdd("Inner Pipe OD", SPROPCRITDIAMO)
+            .AFTListAdd("Outer Pipe ID", SPROPCRITDIAM)
+            .AFTListAdd("Inner Pipe OD", SPROPCRITDIAMO)
 
-            .RENVEVIAListAdd("Duct Width", SPROPDUCT_WIDTH)
-            .RENVEVIAListAdd("Duct Height", SPROPDUCT_HEIGHT)
+            .AFTListAdd("Duct Width", SPROPDUCT_WIDTH)
+            .AFTListAdd("Duct Height", SPROPDUCT_HEIGHT)
 
-            .RENVEVIAListAdd("Flow Area", SPROPAREA)
-            .RENVEVIAListAdd("Wetted Perimiter", SPROPPIPEWETTEDPERIMETERTOTAL)
-            .RENVEVIAListAdd("Coil Diameter", SPROPIG)
-            .RENVEVIAListAdd("Special Condition", SELPROPCODE.SP_SPECIALCONDITION)
+            .AFTListAdd("Flow Area", SPROPAREA)
+            .AFTListAdd("Wetted Perimiter", SPROPPIPEWETTEDPERIMETERTOTAL)
+            .AFTListAdd("Coil Diameter", SPROPIG)
+            .AFTListAdd("Special Condition", SELPROPCODE.SP_SPECIALCONDITION)
 
             If ComplexityLevel < 100 Then
-                .RENVEVIAListAdd("Number of Design Alerts", SELPROPCODE.SP_NUMBERDESIGNALERTS)
+                .AFTListAdd("Number of Design Alerts", SELPROPCODE.SP_NUMBERDESIGNALERTS)
             End If
-            .RENVEVIAListAdd("Show Number/Name/Size/Schedule", SELPROPCODE.SP_LABELS)
-            .RENVEVIAListAdd("Show On Workspace", SELPROPCODE.SP_ONWORKSPACE)
-            .RENVEVIAListAdd("Show In Output", SELPROPCODE.SP_INOUTPUT)
-            .RENVEVIAListAdd("Show On Visual Report", SELPROPCODE.SP_INREPORT)
+            .AFTListAdd("Show Number/Name/Size/Schedule", SELPROPCODE.SP_LABELS)
+            .AFTListAdd("Show On Workspace", SELPROPCODE.SP_ONWORKSPACE)
+            .AFTListAdd("Show In Output", SELPROPCODE.SP_INOUTPUT)
+            .AFTListAdd("Show On Visual Report", SELPROPCODE.SP_INREPORT)
 
             If IsAutomatedSizingUsedAny() Then
-                .RENVEVIAListAdd("Sizing Level", SELPROPCODE.SP_SIZINGLEVEL)
-                .RENVEVIAListAdd("Pipe Linking", SELPROPCODE.SP_LINK_INDEX)
-                .RENVEVIAListAdd("Pipe Size Range", SELPROPCODE.SP_NUMSELECTEDSIZES)
-                .RENVEVIAListAdd("Constraint List", SELPROPCODE.SP_CONSTRAINTLIST)
-                .RENVEVIAListAdd("Zero Cost If Intitial", SELPROPCODE.SP_ZERO_COST_IF_INIT)
+                .AFTListAdd("Sizing Level", SELPROPCODE.SP_SIZINGLEVEL)
+                .AFTListAdd("Pipe Linking", SELPROPCODE.SP_LINK_INDEX)
+                .AFTListAdd("Pipe Size Range", SELPROPCODE.SP_NUMSELECTEDSIZES)
+                .AFTListAdd("Constraint List", SELPROPCODE.SP_CONSTRAINTLIST)
+                .AFTListAdd("Zero Cost If Intitial", SELPROPCODE.SP_ZERO_COST_IF_INIT)
             ElseIf ShowFullCostInfo() Then
-                .RENVEVIAListAdd("Cost Report", SELPROPCODE.SP_SIZINGLEVEL)
+                .AFTListAdd("Cost Report", SELPROPCODE.SP_SIZINGLEVEL)
             End If
 
             If ShowFullCostInfo() Then
-                .RENVEVIAListAdd("Cost Databases Used", SELPROPCODE.SP_COSTDBSUSED)
-                .RENVEVIAListAdd("Material Multipliers", SELPROPCODE.SP_MATCOSTMULTS)
-                .RENVEVIAListAdd("Installation Multipliers", SELPROPCODE.SP_INSTALLCOSTMULTS)
-                .RENVEVIAListAdd("Maintenance Multipliers", SELPROPCODE.SP_MAINTCOSTMULTS)
-                .RENVEVIAListAdd("Fittings & Losses Multipliers", SELPROPCODE.SP_LOSSCOSTMULTS)
-                .RENVEVIAListAdd("Service Start", SELPROPCODE.SP_SERVICESTART)
-                .RENVEVIAListAdd("Service End", SELPROPCODE.SP_SERVICEEND)
+                .AFTListAdd("Cost Databases Used", SELPROPCODE.SP_COSTDBSUSED)
+                .AFTListAdd("Material Multipliers", SELPROPCODE.SP_MATCOSTMULTS)
+                .AFTListAdd("Installation Multipliers", SELPROPCODE.SP_INSTALLCOSTMULTS)
+                .AFTListAdd("Maintenance Multipliers", SELPROPCODE.SP_MAINTCOSTMULTS)
+                .AFTListAdd("Fittings & Losses Multipliers", SELPROPCODE.SP_LOSSCOSTMULTS)
+                .AFTListAdd("Service Start", SELPROPCODE.SP_SERVICESTART)
+                .AFTListAdd("Service End", SELPROPCODE.SP_SERVICEEND)
             End If
 
             .BindEnd()
@@ -622,8 +622,8 @@ Partial Friend Class CPipe
 
         'Assign the check item here
         With LocalList
-            For i = 0 To .RENVEVIAList.Count - 1
-                If MDParamIndex(LocalList.RENVEVIAList(i).Value) > 0 Then
+            For i = 0 To .AFTList.Count - 1
+                If MDParamIndex(LocalList.AFTList(i).Value) > 0 Then
                     .SetItemChecked(i, True)
                 End If
             Next

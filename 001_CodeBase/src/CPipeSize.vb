@@ -1032,7 +1032,7 @@ Friend Class CPipeSize
     End Function
 
     ''' <summary>
-    ''' Compares names after both sides are passed through ToUpperRENVEVIA, using MSTMatch. Returns
+    ''' Compares names after both sides are passed through ToUpperAFT, using MSTMatch. Returns
     ''' the first match, or 0.
     ''' </summary>
     Public Function GetTypeIndex(ByVal TypeName_Renamed As String) As Integer
@@ -1048,10 +1048,10 @@ Friend Class CPipeSize
 
         If EXE_Mode Then On Error Resume Next
         ' TypeName_Renamed is ByVal, so the caller's string is not changed.
-        TypeName_Renamed = ToUpperRENVEVIA(TypeName_Renamed)
+        TypeName_Renamed = ToUpperAFT(TypeName_Renamed)
         GetTypeIndex = 0
         For Index = 1 To mvarNumTypes
-            StringOut = ToUpperRENVEVIA(mvarPipeType(Index).Name)
+            StringOut = ToUpperAFT(mvarPipeType(Index).Name)
             If MSTMatch(TypeName_Renamed, StringOut) = True Then
                 GetTypeIndex = Index
                 Exit For

@@ -510,7 +510,7 @@ SkipObjects2:
     ''' Each child therefore follows its parent depth-first. Parent links must not form a cycle, or
     ''' the recursion never ends.
     ''' </summary>
-    Sub LoadScenarioIntoList(ByRef LocalList As RENVEVIAListBox, ByRef FillStyle As Integer)
+    Sub LoadScenarioIntoList(ByRef LocalList As AFTListBox, ByRef FillStyle As Integer)
 
         If (EXE_Mode) Then On Error Resume Next
 
@@ -521,9 +521,9 @@ SkipObjects2:
             If (FillStyle = 0) Then
                 ' FillStyle 0 lists the full path and any other value the short name. The item
                 ' data is always the scenario manager index.
-                .RENVEVIAListAdd(FullPath, ScenarioMgr.GetScenarioIndex(FullPath))
+                .AFTListAdd(FullPath, ScenarioMgr.GetScenarioIndex(FullPath))
             Else
-                .RENVEVIAListAdd(Name, ScenarioMgr.GetScenarioIndex(FullPath))
+                .AFTListAdd(Name, ScenarioMgr.GetScenarioIndex(FullPath))
             End If
         End With
         For I = 1 To ScenarioMgr.NumScenarios
@@ -532,9 +532,9 @@ SkipObjects2:
 
     End Sub
     ''' <summary>
-    ''' Same as the RENVEVIAListBox overload, for a checked list box.
+    ''' Same as the AFTListBox overload, for a checked list box.
     ''' </summary>
-    Sub LoadScenarioIntoList(ByRef LocalList As RENVEVIACheckedListBox, ByRef FillStyle As Integer)
+    Sub LoadScenarioIntoList(ByRef LocalList As AFTCheckedListBox, ByRef FillStyle As Integer)
 
         If (EXE_Mode) Then On Error Resume Next
 
@@ -543,9 +543,9 @@ SkipObjects2:
         'if the fill style is by path (i.e., FullPath) use the full path, otherwise use the name
         With LocalList
             If (FillStyle = 0) Then
-                .RENVEVIAListAdd(FullPath, ScenarioMgr.GetScenarioIndex(FullPath))
+                .AFTListAdd(FullPath, ScenarioMgr.GetScenarioIndex(FullPath))
             Else
-                .RENVEVIAListAdd(Name, ScenarioMgr.GetScenarioIndex(FullPath))
+                .AFTListAdd(Name, ScenarioMgr.GetScenarioIndex(FullPath))
             End If
         End With
         For I = 1 To ScenarioMgr.NumScenarios

@@ -88,7 +88,7 @@ Partial Friend Class CScenario
         '----------------------------------------------------------------------
         If OrigFileAppNum = GlobalMod.appNumbers.appNumberArrow And OrigFileVer = 2 Then
             For Count = 1 To mvarNumSysPropLines
-                If ToUpperRENVEVIA(mvarSysPropDataName(Count)) = "FLUID DATABASE SOURCE" Then
+                If ToUpperAFT(mvarSysPropDataName(Count)) = "FLUID DATABASE SOURCE" Then
                     ' DataType is kept across iterations. Fluid lines are only rebuilt correctly
                     ' if this source line comes before them in the block.
                     DataType = CInteger(mvarSysPropDataLine(Count), False)
@@ -98,9 +98,9 @@ Partial Friend Class CScenario
                         DataType = 2
                     End If
                     mvarSysPropDataLine(Count) = ToSTR(DataType)
-                ElseIf ToUpperRENVEVIA(mvarSysPropDataName(Count)) = "FRACTION UNITS" Then
+                ElseIf ToUpperAFT(mvarSysPropDataName(Count)) = "FRACTION UNITS" Then
                     mvarSysPropDataName(Count) = "Fraction Units Type"
-                ElseIf Left(ToUpperRENVEVIA(mvarSysPropDataName(Count)), 5) = "FLUID" Then
+                ElseIf Left(ToUpperAFT(mvarSysPropDataName(Count)), 5) = "FLUID" Then
                     If InStr(mvarSysPropDataLine(Count), "Steam (Simplified)") > 0 Then
                         mvarSysPropDataLine(Count) = ReplaceStringWithString(mvarSysPropDataLine(Count), " (Simplified)", "", False)
                     End If
@@ -174,7 +174,7 @@ Partial Friend Class CScenario
 
             For Count = 1 To mvarNumSysPropLines
 
-                If Left(ToUpperRENVEVIA(mvarSysPropDataName(Count)), 5) = "FLUID" Then
+                If Left(ToUpperAFT(mvarSysPropDataName(Count)), 5) = "FLUID" Then
                     If InStr(mvarSysPropDataLine(Count), "Sulfer") > 0 Then
                         mvarSysPropDataLine(Count) = ReplaceStringWithString(mvarSysPropDataLine(Count), "Sulfer", "Sulfur", False)
                     End If
@@ -185,7 +185,7 @@ Partial Friend Class CScenario
         ' Only the name changes to the new upper-case form; the value is kept.
         If (OrigFileAppNum = GlobalMod.appNumbers.appNumberArrow Or OrigFileAppNum = GlobalMod.appNumbers.appNumberTitan) And OrigFileVer < 5 Then
             For Count = 1 To mvarNumSysPropLines
-                If ToUpperRENVEVIA(mvarSysPropDataName(Count)) = "ATMOSPHERIC PRESSURE" Then
+                If ToUpperAFT(mvarSysPropDataName(Count)) = "ATMOSPHERIC PRESSURE" Then
                     mvarSysPropDataName(Count) = "AMBIENT PRESSURE"
                 End If
             Next
@@ -283,7 +283,7 @@ Partial Friend Class CScenario
 
             For Count = 1 To mvarNumDBConnectionLines
                 ' The count line carries no connection and is left as read.
-                If ToUpperRENVEVIA(mvarDBConnectionName(Count)) <> "NUMBER OF DATABASES" Then
+                If ToUpperAFT(mvarDBConnectionName(Count)) <> "NUMBER OF DATABASES" Then
                     DBObj = New CDatabaseObject
                     Call DBObj.ParseDBInfo(mvarDBConnectionLine(Count), "")
                     If DBObj.IsDBFieldConnected(12) Then
@@ -463,7 +463,7 @@ Partial Friend Class CScenario
 
         If (OrigFileAppNum = GlobalMod.appNumbers.appNumberFathom Or OrigFileAppNum = GlobalMod.appNumbers.appNumberMercury) And OrigFileVer <= 6 Then
             For Count = 1 To mvarNumOutputLines
-                If ToUpperRENVEVIA(mvarOutputDataName(Count)) = "COST REPORT ORDER" Then
+                If ToUpperAFT(mvarOutputDataName(Count)) = "COST REPORT ORDER" Then
                     LineFile = ""
                     FilePos = 1
                     Do
@@ -493,7 +493,7 @@ Partial Friend Class CScenario
 
         If (OrigFileAppNum = GlobalMod.appNumbers.appNumberFathom Or OrigFileAppNum = GlobalMod.appNumbers.appNumberMercury) And OrigFileVer <= 7 Then
             For Count = 1 To mvarNumOutputLines
-                If InStr(ToUpperRENVEVIA(mvarOutputDataName(Count)), ToUpperRENVEVIA("Reservoir Summary Order")) > 0 Then
+                If InStr(ToUpperAFT(mvarOutputDataName(Count)), ToUpperAFT("Reservoir Summary Order")) > 0 Then
                     LineFile = ReplaceStringWithString(mvarOutputDataName(Count), "Reservoir Summary Order", "Tank Summary Order", False)
                     mvarOutputDataName(Count) = LineFile
                 End If
@@ -502,7 +502,7 @@ Partial Friend Class CScenario
         If (OrigFileAppNum = GlobalMod.appNumbers.appNumberArrow Or OrigFileAppNum = GlobalMod.appNumbers.appNumberTitan) And OrigFileVer <= 4 Then
             If OrigFileVer = 2.0 Then
                 For Count = 1 To mvarNumOutputLines
-                    If InStr(ToUpperRENVEVIA(mvarOutputDataName(Count)), ToUpperRENVEVIA("Data Units")) > 0 Then
+                    If InStr(ToUpperAFT(mvarOutputDataName(Count)), ToUpperAFT("Data Units")) > 0 Then
                         LineFile = mvarOutputDataLine(Count)
                         LineFile = ReplaceStringWithString(LineFile, "Fraction", "Decimal", False)
                         mvarOutputDataLine(Count) = LineFile
@@ -513,7 +513,7 @@ Partial Friend Class CScenario
             ' 13 to 17, would be rewritten again by 17 to 21.
             If OrigFileVer = 3.0 Then
                 For Count = 1 To mvarNumOutputLines
-                    If InStr(ToUpperRENVEVIA(mvarOutputDataName(Count)), ToUpperRENVEVIA("Valve Summary Order")) > 0 Then
+                    If InStr(ToUpperAFT(mvarOutputDataName(Count)), ToUpperAFT("Valve Summary Order")) > 0 Then
                         LineFile = mvarOutputDataLine(Count)
                         LineFile = ReplaceStringWithString(LineFile, "17", "21", False)
                         LineFile = ReplaceStringWithString(LineFile, "16", "20", False)
@@ -522,7 +522,7 @@ Partial Friend Class CScenario
                         LineFile = ReplaceStringWithString(LineFile, "13", "17", False)
                         mvarOutputDataLine(Count) = LineFile
                     End If
-                    If InStr(ToUpperRENVEVIA(mvarOutputDataName(Count)), ToUpperRENVEVIA("Compressor Summary Order")) > 0 Then
+                    If InStr(ToUpperAFT(mvarOutputDataName(Count)), ToUpperAFT("Compressor Summary Order")) > 0 Then
                         LineFile = mvarOutputDataLine(Count)
                         ' None of the new codes (29 and 31 to 35) is the source of a later
                         ' replacement, so each value is moved once.
@@ -534,7 +534,7 @@ Partial Friend Class CScenario
                         LineFile = ReplaceStringWithString(LineFile, "22", "32", False)
                         mvarOutputDataLine(Count) = LineFile
                     End If
-                    If InStr(ToUpperRENVEVIA(mvarOutputDataName(Count)), ToUpperRENVEVIA("Hex Summary Order")) > 0 Then
+                    If InStr(ToUpperAFT(mvarOutputDataName(Count)), ToUpperAFT("Hex Summary Order")) > 0 Then
                         LineFile = mvarOutputDataLine(Count)
                         ' 13 is replaced before 12 becomes 14, and 10 before 11. A code 9 is
                         ' matched only after a comma, and a leading 9 is handled on the next line.
@@ -551,7 +551,7 @@ Partial Friend Class CScenario
             ' The rename must come after the version 3 renumbering, which finds the line by its
             ' "Compressor Summary Order" name.
             For Count = 1 To mvarNumOutputLines
-                If InStr(ToUpperRENVEVIA(mvarOutputDataName(Count)), ToUpperRENVEVIA("Compressor Summary Order")) > 0 Then
+                If InStr(ToUpperAFT(mvarOutputDataName(Count)), ToUpperAFT("Compressor Summary Order")) > 0 Then
                     LineFile = ReplaceStringWithString(mvarOutputDataName(Count), "Compressor Summary Order", "Pump Summary Order", False)
                     mvarOutputDataName(Count) = LineFile
                 End If
@@ -561,7 +561,7 @@ Partial Friend Class CScenario
         ' spellings are replaced.
         If OrigFileAppNum = GlobalMod.appNumbers.appNumberMercury Or OrigFileAppNum = GlobalMod.appNumbers.appNumberTitan Then
             For Count = 1 To mvarNumOutputLines
-                If InStr(ToUpperRENVEVIA(mvarOutputDataName(Count)), ToUpperRENVEVIA("Optimization")) > 0 Then
+                If InStr(ToUpperAFT(mvarOutputDataName(Count)), ToUpperAFT("Optimization")) > 0 Then
                     LineFile = ReplaceStringWithString(mvarOutputDataName(Count), "Optimization", "Sizing", False)
                     LineFile = ReplaceStringWithString(LineFile, "OPTIMIZATION", "SIZING", False)
                     mvarOutputDataName(Count) = LineFile

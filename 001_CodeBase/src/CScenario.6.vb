@@ -481,7 +481,7 @@ ErrHandler:
             'Check for changed analysis type
             For LCntr = 1 To mvarNumSettingsLines
                 'This part processes information for latest Arrow file
-                If ToUpperRENVEVIA(mvarSettingsDataName(LCntr)) = "ANALYSISTYPE" Then
+                If ToUpperAFT(mvarSettingsDataName(LCntr)) = "ANALYSISTYPE" Then
                     ' Older files stored "0" for the analysis type. It is replaced by the matching
                     ' type of the product that wrote the file, and any other value is kept.
                     If mvarSettingsDataLine(LCntr) = "0" Then
@@ -502,7 +502,7 @@ ErrHandler:
             'Check for changes in the checklist for Impulse
             For LCntr = 1 To mvarNumSettingsLines
                 'This part processes information for latest Arrow file
-                If ToUpperRENVEVIA(mvarSettingsDataName(LCntr)) = "CHECKLISTFLAGS" Then
+                If ToUpperAFT(mvarSettingsDataName(LCntr)) = "CHECKLISTFLAGS" Then
                     ReDim CheckFlags(8)
                     GetIntArray(mvarSettingsDataLine(LCntr), 0, 6, CheckFlags, ErrNum, ErrLocation, False)
                     ' Leaving here skips the reset at the end, so ErrLocation still reads
@@ -672,7 +672,7 @@ ErrHandler:
         ' already hold pixels and are left as read.
         If (OrigFileAppNum = appNumbers.appNumberFathom And OrigFileVer <= 7) Or (OrigFileAppNum = appNumbers.appNumberArrow And OrigFileVer <= 4) Or (OrigFileAppNum = appNumbers.appNumberImpulse And OrigFileVer <= 4) Or (OrigFileAppNum = appNumbers.appNumberMercury And OrigFileVer <= 7) Or (OrigFileAppNum = appNumbers.appNumberTitan And OrigFileVer <= 4) Then
             For LCntr = 1 To mvarNumVRLines
-                If ToUpperRENVEVIA(mvarVRDataName(LCntr)) = "VRTITLELOCATION" Then
+                If ToUpperAFT(mvarVRDataName(LCntr)) = "VRTITLELOCATION" Then
 
                     ReadXYValues(mvarVRDataLine(LCntr), LocX, LocY, ErrLocation)
 
@@ -686,7 +686,7 @@ ErrHandler:
                     mvarVRDataLine(LCntr) = LocX.ToString() & "," & LocY.ToString()
                 End If
 
-                If ToUpperRENVEVIA(mvarVRDataName(LCntr)) = "VRLEGENDLOCATION" Then
+                If ToUpperAFT(mvarVRDataName(LCntr)) = "VRLEGENDLOCATION" Then
 
                     ReadXYValues(mvarVRDataLine(LCntr), LocX, LocY, ErrLocation)
 

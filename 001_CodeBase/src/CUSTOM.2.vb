@@ -282,7 +282,7 @@ ErrHandler:
         Cursor.Current = Cursors.Default
         temp = "Error adding custom component to database:" & vbCrLf & vbCrLf
         temp = temp & ErrorToString(Err.Number)
-        MsgBox(temp, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+        MsgBox(temp, MsgBoxStyle.Exclamation, AFTAppName)
         ErrorCode = -1
     End Sub
 
@@ -413,7 +413,7 @@ ErrHandler:
         Cursor.Current = Cursors.Default
         temp = "Error adding custom fluid to database:" & vbCrLf & vbCrLf
         temp = temp & ErrorToString(Err.Number)
-        MsgBox(temp, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+        MsgBox(temp, MsgBoxStyle.Exclamation, AFTAppName)
 
     End Sub
 

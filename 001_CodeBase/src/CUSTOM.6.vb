@@ -295,13 +295,13 @@ Partial Module CUSTOM
         Dim j As Integer
 
         On Error Resume Next
-        CompName = ToUpperRENVEVIA(CompName)
+        CompName = ToUpperAFT(CompName)
         ' Go through the list of custom junctions and see if there is already a junction with this name
         ' Return an index to that junction
         If CompName <> "None" Then
             ' The first match wins. A result of 0 means not found, because the list is 1-based.
             For j = 1 To NumCustomJcts
-                If ToUpperRENVEVIA(CustomJctObj(j).CustomName) = CompName Then
+                If ToUpperAFT(CustomJctObj(j).CustomName) = CompName Then
                     GetCustomCompIndex = j
                     Exit Function
                 End If
@@ -314,10 +314,10 @@ Partial Module CUSTOM
         Dim j As Integer
 
         On Error Resume Next
-        FluidName = ToUpperRENVEVIA(FluidName)
+        FluidName = ToUpperAFT(FluidName)
         ' The first match wins. 0 means no fluid has this name.
         For j = 1 To NumCustomFluids
-            If ToUpperRENVEVIA(CustomFluidObj(j).FluidName) = FluidName Then
+            If ToUpperAFT(CustomFluidObj(j).FluidName) = FluidName Then
                 GetCustomFluidIndex = j
                 Exit Function
             End If

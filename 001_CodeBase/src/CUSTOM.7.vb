@@ -178,13 +178,13 @@ ErrorOccurred:
 
         Dim ErrMsg As String = "Error changing custom fluid in database:" & vbCrLf & vbCrLf
         ErrMsg &= ErrorToString(Err.Number)
-        MsgBox(ErrMsg, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, RENVEVIAAppName)
+        MsgBox(ErrMsg, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, AFTAppName)
 
         ErrorCode = -1
 
     End Sub
 
-    Public Sub LoadDBJctsIntoList(ByRef LocalList As RENVEVIAListBox, ByRef DBIndex As Integer, ByRef JctType As Integer, ByRef AddNoneToList As Boolean)
+    Public Sub LoadDBJctsIntoList(ByRef LocalList As AFTListBox, ByRef DBIndex As Integer, ByRef JctType As Integer, ByRef AddNoneToList As Boolean)
 
         If EXE_Mode Then On Error Resume Next
 
@@ -201,7 +201,7 @@ ErrorOccurred:
                 If .JctType = JctType Then
                     ' A DBIndex of 0 lists matching junctions from every database.
                     If .DBSourceNum = DBIndex Or DBIndex = 0 Then
-                        LocalList.RENVEVIAListAdd(.CustomName, I)
+                        LocalList.AFTListAdd(.CustomName, I)
 
                     End If
                 End If
@@ -211,7 +211,7 @@ ErrorOccurred:
         LocalList.BindEnd()
 
         ' "None" is added, tagged -1, only when no junction matched.
-        If LocalList.RENVEVIAList.Count = 0 And AddNoneToList Then LocalList.RENVEVIAListAdd("None", -1)
+        If LocalList.AFTList.Count = 0 And AddNoneToList Then LocalList.AFTListAdd("None", -1)
         ' Leaves nothing selected after loading.
         LocalList.SelectedIndex = -1
     End Sub
@@ -431,7 +431,7 @@ ErrorOccured:
 
         Dim ErrMsg As String = "Error adding custom Insulation to database:" & vbCrLf & vbCrLf
         ErrMsg &= ErrorToString(Err.Number)
-        MsgBox(ErrMsg, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, RENVEVIAAppName)
+        MsgBox(ErrMsg, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, AFTAppName)
 
     End Sub
 
@@ -515,7 +515,7 @@ ErrorOccurred:
         Cursor.Current = Cursors.Default
         Dim ErrMsg As String = "Error changing custom Insulation in database:" & vbCrLf & vbCrLf
         ErrMsg &= ErrorToString(Err.Number)
-        MsgBox(ErrMsg, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, RENVEVIAAppName)
+        MsgBox(ErrMsg, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, AFTAppName)
 
         ErrorCode = -1
 
@@ -523,16 +523,16 @@ ErrorOccurred:
 
     ''' <summary>
     ''' Returns the 1-based index of the first custom insulation whose name matches, ignoring case
-    ''' through ToUpperRENVEVIA. Returns 0 when none matches.
+    ''' through ToUpperAFT. Returns 0 when none matches.
     ''' </summary>
     Public Function GetCustomInsulationIndex(ByVal Insulationname As String) As Integer
 
         If EXE_Mode Then On Error Resume Next
 
-        Insulationname = ToUpperRENVEVIA(Insulationname)
+        Insulationname = ToUpperAFT(Insulationname)
 
         For I As Integer = 1 To NumCustomInsulations
-            If ToUpperRENVEVIA(CustomInsulationObj(I).Name) = Insulationname Then
+            If ToUpperAFT(CustomInsulationObj(I).Name) = Insulationname Then
                 GetCustomInsulationIndex = I
                 Exit Function
             End If

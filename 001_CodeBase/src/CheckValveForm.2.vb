@@ -51,7 +51,7 @@ Partial Friend Class CheckValveForm
     ''' Each control is declared WithEvents, so assigning a new instance moves its Handles-bound
     ''' handlers from the old control to the new one.
     ''' </summary>
-    Public WithEvents CMB_ElevationUnits As RENVEVIAComboBox
+    Public WithEvents CMB_ElevationUnits As AFTComboBox
     Public WithEvents TXT_ElevationOut As TextBox
     Public WithEvents CHK_ElevationSame As CheckBox
     Public WithEvents LBL_ElevationIn As Label
@@ -62,24 +62,24 @@ Partial Friend Class CheckValveForm
     Public WithEvents LBL_DownstreamPipe As System.Windows.Forms.Label
     Public WithEvents LBL_UpstreamPipe As System.Windows.Forms.Label
     Public WithEvents FRM_Pipes As System.Windows.Forms.GroupBox
-    Public WithEvents CMB_SameAs As RENVEVIAComboBox
+    Public WithEvents CMB_SameAs As AFTComboBox
     Public WithEvents BTN_Jump As System.Windows.Forms.Button
-    Public WithEvents CMB_Name As RENVEVIAComboBox
+    Public WithEvents CMB_Name As AFTComboBox
     Public WithEvents BTN_OK As System.Windows.Forms.Button
     Public WithEvents BTN_Cancel As System.Windows.Forms.Button
     Public WithEvents BTN_Help As System.Windows.Forms.Button
     Public WithEvents TXT_JctNumber As System.Windows.Forms.TextBox
-    Public WithEvents CMB_CustomList As RENVEVIAComboBox
+    Public WithEvents CMB_CustomList As AFTComboBox
     Public WithEvents TXT_CloseVelocity As TextBox
-    Public WithEvents CMB_CloseVelocityUnits As RENVEVIAComboBox
+    Public WithEvents CMB_CloseVelocityUnits As AFTComboBox
     Public WithEvents FRM_CloseVelocity As System.Windows.Forms.GroupBox
-    Public WithEvents CMB_RestrictedAreaUnits As RENVEVIAComboBox
+    Public WithEvents CMB_RestrictedAreaUnits As AFTComboBox
     Public WithEvents TXT_RestrictedArea As System.Windows.Forms.TextBox
     Public WithEvents FRM_RestrictedArea As System.Windows.Forms.GroupBox
     Public WithEvents TXT_FD As System.Windows.Forms.TextBox
     Public WithEvents TXT_FL As System.Windows.Forms.TextBox
     Public WithEvents TXT_xt As System.Windows.Forms.TextBox
-    Public WithEvents CMB_IDUnits As RENVEVIAComboBox
+    Public WithEvents CMB_IDUnits As AFTComboBox
     Public WithEvents TXT_ID As TextBox
     Public WithEvents BTN_IDInfo As System.Windows.Forms.Button
     Public WithEvents BTN_FDInfo As System.Windows.Forms.Button
@@ -87,13 +87,13 @@ Partial Friend Class CheckValveForm
     Public WithEvents BTN_CVGuide As System.Windows.Forms.Button
     Public WithEvents OPT_DeltaPressureType_Head As RadioButton
     Public WithEvents OPT_DeltaPressureType_Pressure As RadioButton
-    Public WithEvents CMB_DeltaPressureUnits As RENVEVIAComboBox
+    Public WithEvents CMB_DeltaPressureUnits As AFTComboBox
     Public WithEvents TXT_DeltaPressure As TextBox
     Public WithEvents LBL_DeltaPressure As Label
     Public WithEvents FRM_DeltaPressure As GroupBox
-    Public WithEvents CMB_BaseAreaType As RENVEVIAComboBox
+    Public WithEvents CMB_BaseAreaType As AFTComboBox
     Public WithEvents TXT_UserBaseArea As TextBox
-    Public WithEvents CMB_UserBaseAreaUnits As RENVEVIAComboBox
+    Public WithEvents CMB_UserBaseAreaUnits As AFTComboBox
     Public WithEvents FRM_BaseAreaType As System.Windows.Forms.GroupBox
     Public WithEvents TXT_Loss As System.Windows.Forms.TextBox
     Public WithEvents BTN_CVInfo As System.Windows.Forms.Button

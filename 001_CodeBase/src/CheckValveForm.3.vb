@@ -29,12 +29,12 @@ Partial Friend Class CheckValveForm
     ''' Each getter below hands shared junction-form code the control field itself, so anything done
     ''' through these properties acts directly on this form's controls.
     ''' </summary>
-    Public ReadOnly Property cCMB_CustomList As RENVEVIACombobox Implements iCommonJunctionForm.cCMB_CustomList
+    Public ReadOnly Property cCMB_CustomList As AFTComboBox Implements iCommonJunctionForm.cCMB_CustomList
         Get
             Return CMB_CustomList
         End Get
     End Property
-    Public ReadOnly Property cCMB_Name As RENVEVIACombobox Implements iCommonJunctionForm.cCMB_Name
+    Public ReadOnly Property cCMB_Name As AFTComboBox Implements iCommonJunctionForm.cCMB_Name
         Get
             Return CMB_Name
         End Get
@@ -97,25 +97,25 @@ Partial Friend Class CheckValveForm
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_ElevationUnits As RENVEVIACombobox Implements iCommonJunctionForm.cCMB_ElevationUnits
+    Public ReadOnly Property cCMB_ElevationUnits As AFTComboBox Implements iCommonJunctionForm.cCMB_ElevationUnits
         Get
             Return CMB_ElevationUnits
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_IconSize As RENVEVIACombobox Implements iCommonJunctionForm.cCMB_IconSize
+    Public ReadOnly Property cCMB_IconSize As AFTComboBox Implements iCommonJunctionForm.cCMB_IconSize
         Get
             Return CMB_IconSize
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_InitialPressureUnits As RENVEVIACombobox Implements iCommonJunctionForm.cCMB_InitialPressureUnits
+    Public ReadOnly Property cCMB_InitialPressureUnits As AFTComboBox Implements iCommonJunctionForm.cCMB_InitialPressureUnits
         Get
             Return CMB_InitialPressureUnits
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_InitialTemperatureUnits As RENVEVIACombobox Implements iCommonJunctionForm.cCMB_InitialTemperatureUnits
+    Public ReadOnly Property cCMB_InitialTemperatureUnits As AFTComboBox Implements iCommonJunctionForm.cCMB_InitialTemperatureUnits
         Get
             Return CMB_InitialTemperatureUnits
         End Get
@@ -242,7 +242,7 @@ Partial Friend Class CheckValveForm
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_BaseAreaType As RENVEVIACombobox Implements iCommonJunctionForm.cCMB_BaseAreaType
+    Public ReadOnly Property cCMB_BaseAreaType As AFTComboBox Implements iCommonJunctionForm.cCMB_BaseAreaType
         Get
             Return CMB_BaseAreaType
         End Get
@@ -254,7 +254,7 @@ Partial Friend Class CheckValveForm
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_UserBaseAreaUnits As RENVEVIACombobox Implements iCommonJunctionForm.cCMB_UserBaseAreaUnits
+    Public ReadOnly Property cCMB_UserBaseAreaUnits As AFTComboBox Implements iCommonJunctionForm.cCMB_UserBaseAreaUnits
         Get
             Return CMB_UserBaseAreaUnits
         End Get
@@ -355,11 +355,11 @@ Partial Friend Class CheckValveForm
         End Get
     End Property
 
-    Public Property cCMB_MultiplierDiameterUnits As RENVEVIACombobox Implements iSpecWinOptimization.cCMB_MultiplierDiameterUnits
+    Public Property cCMB_MultiplierDiameterUnits As AFTComboBox Implements iSpecWinOptimization.cCMB_MultiplierDiameterUnits
         Get
             Return CMB_MultiplierDiameterUnits
         End Get
-        Set(value As RENVEVIACombobox)
+        Set(value As AFTComboBox)
             ' Assigning replaces the field the form reads from, not the contents of the current
             ' combobox.
             CMB_MultiplierDiameterUnits = value
@@ -508,7 +508,7 @@ Partial Friend Class CheckValveForm
         End If
 
         ' One tab stop at 50 splits each cost line into two columns.
-        SetTabStopsInRENVEVIAListBox(Me.LST_CostsInfo, {50})
+        SetTabStopsInAFTListBox(Me.LST_CostsInfo, {50})
         SetGridMaxRows(Me.GRD_LossMultiplier, 1)
         SetGridMaxRows(Me.GRD_CvVsTheta, 1)
 
@@ -585,7 +585,7 @@ Partial Friend Class CheckValveForm
         End If
 
         Dim I As Integer
-        Dim aCollOfCheckBoxes As RENVEVIAListItem
+        Dim aCollOfCheckBoxes As AFTListItem
 
         With FormJctObj.JCheckValve
 

@@ -189,7 +189,7 @@ Partial Friend Class CheckValveForm
     Private Sub LST_Undefined_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles LST_Undefined.SelectedIndexChanged
         ' The list is for display only, so any selection is cleared at once.
         With LST_Undefined
-            If .RENVEVIAList.Count > 0 Then .SelectedIndex = -1
+            If .AFTList.Count > 0 Then .SelectedIndex = -1
         End With
 
     End Sub
@@ -489,7 +489,7 @@ Partial Friend Class CheckValveForm
             ' An index of 0 or less means the name was not found in the custom database.
             If Idx <= 0 Then
                 Msg = "Could not find specified custom junction type in user database."
-                MsgBox(Msg, MsgBoxStyle.Information, RENVEVIAAppName)
+                MsgBox(Msg, MsgBoxStyle.Information, AFTAppName)
                 Me.LoadFlag = False
                 Exit Sub
             End If
@@ -513,11 +513,11 @@ Partial Friend Class CheckValveForm
 
         'Check for a copy from parent junction data
         If Selection = "Parent Junction Data" And Me.CMB_SameAs.SelectedIndex = 0 Then
-            OtherJctIndex = CMB_SameAs.RENVEVIAListSelectedValue()
+            OtherJctIndex = CMB_SameAs.AFTListSelectedValue()
             Call CopyOtherJct(OtherJctIndex, 0, True)
             'Perform copy from other junction
         Else
-            OtherJctIndex = CMB_SameAs.RENVEVIAListSelectedValue()
+            OtherJctIndex = CMB_SameAs.AFTListSelectedValue()
             OtherJctTag = JctObj(OtherJctIndex).Number
             'Don't wipe yourself out!
             If OtherJctIndex = Me.CurrentJctIndex Then Exit Sub

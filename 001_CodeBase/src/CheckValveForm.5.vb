@@ -174,7 +174,7 @@ SkipRow:
                         ' field skips the check.
                         If CSingle(TXT_FullyOpenAngle.Text, False, False) <> .XValue(1) Then
                             ResultString = "The first Θ entered in the Valve Loss vs. Θ table must match the specified Θ When Fully Open value."
-                            MsgBox(ResultString, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+                            MsgBox(ResultString, MsgBoxStyle.Exclamation, AFTAppName)
                             ErrFlag = True
                         End If
                     End If
@@ -183,7 +183,7 @@ SkipRow:
                         ' The first table loss must equal the full open loss entered in TXT_Loss.
                         If CSingle(TXT_Loss.Text, False, False) <> .YValue(1, 1) Then
                             ResultString = "The first Loss Value in the Valve Loss vs. Θ table must match Full Open Loss value."
-                            MsgBox(ResultString, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+                            MsgBox(ResultString, MsgBoxStyle.Exclamation, AFTAppName)
                             ErrFlag = True
                         End If
                     End If
@@ -194,7 +194,7 @@ SkipRow:
                         ' angle.
                         If CSingle(TXT_FullyClosedAngle.Text, False, False) <> .XValue(.NumDataPoints) Then
                             ResultString = "The last Θ entered in the Valve Loss vs. Θ table must match the specified Θ When Fully Closed value."
-                            MsgBox(ResultString, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+                            MsgBox(ResultString, MsgBoxStyle.Exclamation, AFTAppName)
                             ErrFlag = True
                         End If
                     End If
@@ -202,7 +202,7 @@ SkipRow:
                     ' The last loss must be exactly zero. Any small nonzero value is rejected.
                     If .YValue(.NumDataPoints, 1) <> 0# Then
                         ResultString = "The last Loss Value in the Valve Loss vs. Θ table must be zero (valve is closed)."
-                        MsgBox(ResultString, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+                        MsgBox(ResultString, MsgBoxStyle.Exclamation, AFTAppName)
                         ErrFlag = True
                     End If
                 End If
@@ -283,7 +283,7 @@ SkipRow:
 
                 ' Base area types 2 and 3 use the user-entered base area, so only these highlight
                 ' that field.
-                Dim VBAT_Index As Integer = CMB_BaseAreaType.RENVEVIAListSelectedValue
+                Dim VBAT_Index As Integer = CMB_BaseAreaType.AFTListSelectedValue
                 If VBAT_Index = 2 Or VBAT_Index = 3 Then TXT_UserBaseArea.BackColor = DefaultColor
 
                 Select Case GetOption(FRM_LossModel, -1)

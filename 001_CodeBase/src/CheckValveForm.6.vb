@@ -211,13 +211,13 @@ Partial Friend Class CheckValveForm
 		ChangeFlag1 = Change_ComboBox_ListIndex(CMB_MultiplierDiameterUnits, RawData.XUnits, False, False, False)
 		RawData = Nothing
 		
-		CType(CMB_BaseAreaType, System.Windows.Forms.ComboBox).SelectedIndex = CMB_BaseAreaType.RENVEVIAListGetIndex(J.BaseAreaType)
+		CType(CMB_BaseAreaType, System.Windows.Forms.ComboBox).SelectedIndex = CMB_BaseAreaType.AFTListGetIndex(J.BaseAreaType)
 		
 		' A user base area and its units are loaded only for base area types 2 and higher. The
 		' value is shown only once the units were found in the list.
 		If J.BaseAreaType >= 2 Then
 			If UnitsExist(J.BaseAreaUnits) Then
-				CType(CMB_UserBaseAreaUnits, System.Windows.Forms.ComboBox).SelectedIndex = CMB_UserBaseAreaUnits.RENVEVIAListGetIndex(J.BaseAreaUnits)
+				CType(CMB_UserBaseAreaUnits, System.Windows.Forms.ComboBox).SelectedIndex = CMB_UserBaseAreaUnits.AFTListGetIndex(J.BaseAreaUnits)
 				
 				If CType(CMB_UserBaseAreaUnits, System.Windows.Forms.ComboBox).SelectedIndex >= 0 Then
 					TXT_UserBaseArea.Text = ToSTR(J.BaseAreaValue)
@@ -234,9 +234,9 @@ Partial Friend Class CheckValveForm
 				If myIndex >= 0 Then LST_Constraints.SetItemChecked(myIndex, True)
 			Next I
 			' The select buttons are enabled only when the list has entries.
-			BTN_SelectConstraint_All.Enabled = LST_Constraints.RENVEVIAList.Count > 0
-			BTN_SelectConstraint_None.Enabled = LST_Constraints.RENVEVIAList.Count > 0
-			BTN_SelectConstraint_Invert.Enabled = LST_Constraints.RENVEVIAList.Count > 0
+			BTN_SelectConstraint_All.Enabled = LST_Constraints.AFTList.Count > 0
+			BTN_SelectConstraint_None.Enabled = LST_Constraints.AFTList.Count > 0
+			BTN_SelectConstraint_Invert.Enabled = LST_Constraints.AFTList.Count > 0
 		End If
 		
 		Call ClearOptions(FRM_Sizing)
@@ -298,7 +298,7 @@ Partial Friend Class CheckValveForm
 		CMB_DynPerformance.BindStart()
 		For I = 0 To 5
 			' Adds six entries, 0 to 5, and each entry's item data equals its index.
-			CMB_DynPerformance.RENVEVIAListAdd(GetCheckValveDynamicPerformanceText(I), I)
+			CMB_DynPerformance.AFTListAdd(GetCheckValveDynamicPerformanceText(I), I)
 		Next I
 		CMB_DynPerformance.BindEnd()
 
@@ -351,7 +351,7 @@ Partial Friend Class CheckValveForm
 		If ParentArrayIndex > 0 Then
 			' The parent entry goes in at position 0. SelectedIndex is then reset to -1 so the
 			' insert selects nothing.
-			CMB_SameAs.RENVEVIAListInsert(0, "Parent Junction Data", ParentArrayIndex)
+			CMB_SameAs.AFTListInsert(0, "Parent Junction Data", ParentArrayIndex)
 			CType(CMB_SameAs, System.Windows.Forms.ComboBox).SelectedIndex = -1
 		End If
 		
@@ -437,11 +437,11 @@ Partial Friend Class CheckValveForm
 
 		Call Load_Torque_Units(CMB_SpringConstantUnits)
 		With CMB_SpringConstantUnits
-			For I = 0 To .RENVEVIAList.Count - 1
+			For I = 0 To .AFTList.Count - 1
 				' Appends "/deg" to every torque unit name, so a unit named X is listed as
 				' "X/deg". The closed torque list is loaded on its own afterwards and keeps the
 				' plain names.
-				.RENVEVIAList.Item(I).Name = .RENVEVIAList.Item(I).Name & "/deg"
+				.AFTList.Item(I).Name = .AFTList.Item(I).Name & "/deg"
 			Next I
 		End With
 		Call Load_Torque_Units(CMB_ValveClosedTorqueUnits)

@@ -18,9 +18,9 @@ Partial Class CheckValveForm
     Public WithEvents BTN_DAAll As System.Windows.Forms.Button
     Public WithEvents BTN_DANone As System.Windows.Forms.Button
     Public WithEvents BTN_DAManager As System.Windows.Forms.Button
-    Public WithEvents LST_DesignAlerts As RENVEVIACheckedListBox
+    Public WithEvents LST_DesignAlerts As AFTCheckedListBox
     Friend WithEvents mCvVsTime As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents PNL_WithoutInertia As RENVEVIAPanel
+    Friend WithEvents PNL_WithoutInertia As AFTPanel
     Friend WithEvents LBL_WithoutInertia As System.Windows.Forms.Label
     Public WithEvents OPT_Inertia_SwingCheck As System.Windows.Forms.RadioButton
     Friend WithEvents LBL_WithInertia As System.Windows.Forms.Label
@@ -28,37 +28,37 @@ Partial Class CheckValveForm
     Public WithEvents OPT_Inertia_Decelerate As System.Windows.Forms.RadioButton
     Public WithEvents BTN_Inertia_Info As System.Windows.Forms.Button
     Friend WithEvents FRM_InertiaModel As System.Windows.Forms.GroupBox
-    Friend WithEvents PNL_WithInertia As RENVEVIAPanel
+    Friend WithEvents PNL_WithInertia As AFTPanel
     Friend WithEvents FRM_SwingCheck_Model As System.Windows.Forms.GroupBox
     Friend WithEvents PIC_CheckValveDiagram As System.Windows.Forms.PictureBox
     Public WithEvents TXT_FullyClosedAngle As System.Windows.Forms.TextBox
-    Public WithEvents CMB_SpringConstantUnits As RENVEVIAComboBox
+    Public WithEvents CMB_SpringConstantUnits As AFTComboBox
     Public WithEvents LBL_FullyClosedAngle As System.Windows.Forms.Label
     Public WithEvents LBL_SpringConstant As System.Windows.Forms.Label
     Public WithEvents TXT_FullyOpenAngle As System.Windows.Forms.TextBox
     Public WithEvents TXT_SpringConstant As System.Windows.Forms.TextBox
     Public WithEvents TXT_ValveClosedTorque As System.Windows.Forms.TextBox
     Public WithEvents LBL_ValveClosedTorque As System.Windows.Forms.Label
-    Public WithEvents CMB_DiskInertiaUnits As RENVEVIAComboBox
-    Public WithEvents CMB_DiskAreaUnits As RENVEVIAComboBox
+    Public WithEvents CMB_DiskInertiaUnits As AFTComboBox
+    Public WithEvents CMB_DiskAreaUnits As AFTComboBox
     Public WithEvents LBL_DiskInertia As System.Windows.Forms.Label
-    Public WithEvents CMB_LengthToCGUnits As RENVEVIAComboBox
+    Public WithEvents CMB_LengthToCGUnits As AFTComboBox
     Public WithEvents TXT_DiskInertia As System.Windows.Forms.TextBox
-    Public WithEvents CMB_DiskWeightUnits As RENVEVIAComboBox
+    Public WithEvents CMB_DiskWeightUnits As AFTComboBox
     Public WithEvents TXT_DiskArea As System.Windows.Forms.TextBox
     Public WithEvents LBL_DiskArea As System.Windows.Forms.Label
     Public WithEvents TXT_DiskWeight As System.Windows.Forms.TextBox
     Public WithEvents TXT_LengthToCG As System.Windows.Forms.TextBox
     Public WithEvents LBL_DiskWeight As System.Windows.Forms.Label
     Public WithEvents LBL_LengthToCG As System.Windows.Forms.Label
-    Public WithEvents CMB_ValveClosedTorqueUnits As RENVEVIAComboBox
+    Public WithEvents CMB_ValveClosedTorqueUnits As AFTComboBox
     Public WithEvents FRM_ValveCvData As System.Windows.Forms.GroupBox
     Public WithEvents BTN_ShowCVThetaGraph As System.Windows.Forms.Button
     Public WithEvents PIC_CvThetaButton As System.Windows.Forms.PictureBox
     Public WithEvents BTN_EditCvThetaGrid As System.Windows.Forms.Button
     Public WithEvents GRD_CvVsTheta As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
     Public WithEvents LBL_DynamicPerf As System.Windows.Forms.Label
-    Public WithEvents CMB_DynPerformance As RENVEVIAComboBox
+    Public WithEvents CMB_DynPerformance As AFTComboBox
     Friend WithEvents PIC_DynamicPerf As System.Windows.Forms.PictureBox
     Friend WithEvents FRM_PipeSlope As System.Windows.Forms.GroupBox
     Public WithEvents LBL_ValveOrientationAngle As System.Windows.Forms.Label

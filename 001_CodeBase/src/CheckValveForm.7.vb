@@ -125,7 +125,7 @@ Partial Friend Class CheckValveForm
 			.ValveState = 0
 			
 			.BaseAreaUnits = "None"
-			.BaseAreaType = CMB_BaseAreaType.RENVEVIAListSelectedValue
+			.BaseAreaType = CMB_BaseAreaType.AFTListSelectedValue
 			' No selection yields a negative value, which falls back to the first base-area type.
 			If (.BaseAreaType < 0) Then .BaseAreaType = 0
 			' Relies on enum order: every type from checkvalveBaseAreaSpecified upward uses the
@@ -211,7 +211,7 @@ Partial Friend Class CheckValveForm
 			
 			' Alerts are rebuilt from the checked items, so unchecking an item removes that alert.
 			.ClearAllDesignAlerts()
-			Dim li As RENVEVIAListItem
+			Dim li As AFTListItem
 			For	Each li In LST_DesignAlerts.CheckedItems
 				.AddDesignAlert(li.Value, NotesFlagsEnum.compIsUserAlert, objtypesEnum.objtypeJct)
 			Next li
@@ -308,7 +308,7 @@ Partial Friend Class CheckValveForm
 				TXT_UserBaseArea.Text = ""
 			Else
 				
-				Select Case CMB_BaseAreaType.RENVEVIAListSelectedValue
+				Select Case CMB_BaseAreaType.AFTListSelectedValue
 					Case GlobalMod.CheckValveBaseAreaEnum.checkvalveBaseAreaLargest, GlobalMod.CheckValveBaseAreaEnum.checkvalveBaseAreaSmallest, GlobalMod.CheckValveBaseAreaEnum.checkvalveBaseAreaUpstream, GlobalMod.CheckValveBaseAreaEnum.checkvalveBaseAreaDownstream
 						CMB_UserBaseAreaUnits.BindStart()
 						TXT_UserBaseArea.Text = ""

@@ -22,7 +22,7 @@ Partial Friend Class CheckValveForm
             ElseIf Not IsNumeric(.EditText) Then
                 ErrStr = "Only real numbers are allowed."
                 ErrStr = ErrStr & " Please enter a new value."
-                MsgBox(ErrStr, MsgBoxStyle.Exclamation + MsgBoxStyle.OKOnly, RENVEVIAAppName)
+                MsgBox(ErrStr, MsgBoxStyle.Exclamation + MsgBoxStyle.OKOnly, AFTAppName)
                 eventArgs.Cancel = True
                 Exit Sub
             Else
@@ -74,7 +74,7 @@ Partial Friend Class CheckValveForm
             ElseIf Not IsNumeric(.EditText) Then
                 ErrStr = "Only real numbers are allowed for constants."
                 ErrStr = ErrStr & " Please enter a new constant."
-                MsgBox(ErrStr, MsgBoxStyle.Exclamation + MsgBoxStyle.OKOnly, RENVEVIAAppName)
+                MsgBox(ErrStr, MsgBoxStyle.Exclamation + MsgBoxStyle.OKOnly, AFTAppName)
                 eventArgs.Cancel = True
                 Exit Sub
             End If
@@ -124,7 +124,7 @@ Partial Friend Class CheckValveForm
             ElseIf Not IsNumeric(.EditText) Then
                 ErrStr = "Only real numbers are allowed."
                 ErrStr = ErrStr & " Please enter a new value."
-                MsgBox(ErrStr, MsgBoxStyle.Exclamation + MsgBoxStyle.OKOnly, RENVEVIAAppName)
+                MsgBox(ErrStr, MsgBoxStyle.Exclamation + MsgBoxStyle.OKOnly, AFTAppName)
                 eventArgs.Cancel = True
                 GoTo get_out
             End If
@@ -143,7 +143,7 @@ get_out:
             ElseIf Not IsNumeric(.EditText) Then
                 ErrStr = "Only real numbers are allowed."
                 ErrStr = ErrStr & " Please enter a new value."
-                MsgBox(ErrStr, MsgBoxStyle.Exclamation + MsgBoxStyle.OKOnly, RENVEVIAAppName)
+                MsgBox(ErrStr, MsgBoxStyle.Exclamation + MsgBoxStyle.OKOnly, AFTAppName)
                 eventArgs.Cancel = True
                 GoTo get_out
             End If
@@ -313,7 +313,7 @@ get_out:
 
         If eventArgs.Index < 0 Then Exit Sub
 
-        Dim SetID As Integer = DirectCast(DirectCast(Me.LST_DesignAlerts, RENVEVIACheckedListBox).Items(eventArgs.Index), RENVEVIAListItem).Value
+        Dim SetID As Integer = DirectCast(DirectCast(Me.LST_DesignAlerts, AFTCheckedListBox).Items(eventArgs.Index), AFTListItem).Value
         Dim DAIndex As Integer
         Dim mDAChecked As Boolean
 
@@ -557,7 +557,7 @@ get_out:
                 ErrString = "Disk Inertia must be greater than or equal to zero."
                 ' The entry is only warned about: the text stays in the box, and focus returns
                 ' with the text selected only while the box is enabled and visible.
-                MsgBox(ErrString, MsgBoxStyle.Exclamation + MsgBoxStyle.OKOnly, RENVEVIAAppName)
+                MsgBox(ErrString, MsgBoxStyle.Exclamation + MsgBoxStyle.OKOnly, AFTAppName)
                 With TXT_DiskInertia
                     If .Enabled And .Visible Then
                         If .Enabled And .Visible Then .Focus()
@@ -576,7 +576,7 @@ get_out:
         If Len(TXT_DiskArea.Text) > 0 Then
             If CSingle(TXT_DiskArea.Text) <= 0 Then
                 ErrString = "Disk Area must be greater than zero."
-                MsgBox(ErrString, MsgBoxStyle.Exclamation + MsgBoxStyle.OKOnly, RENVEVIAAppName)
+                MsgBox(ErrString, MsgBoxStyle.Exclamation + MsgBoxStyle.OKOnly, AFTAppName)
                 With TXT_DiskArea
                     If .Enabled And .Visible Then
                         If .Enabled And .Visible Then .Focus()
@@ -595,7 +595,7 @@ get_out:
         If Len(TXT_DiskWeight.Text) > 0 Then
             If CSingle(TXT_DiskWeight.Text) <= 0 Then
                 ErrString = "Disk Weight must be greater than zero."
-                MsgBox(ErrString, MsgBoxStyle.Exclamation + MsgBoxStyle.OKOnly, RENVEVIAAppName)
+                MsgBox(ErrString, MsgBoxStyle.Exclamation + MsgBoxStyle.OKOnly, AFTAppName)
                 With TXT_DiskWeight
                     If .Enabled And .Visible Then
                         If .Enabled And .Visible Then .Focus()
@@ -615,7 +615,7 @@ get_out:
             If CSingle(TXT_LengthToCG.Text) <= 0 Then
                 ErrString = "Distance to disk center of gravity must be greater " & _
                  "than zero."
-                MsgBox(ErrString, MsgBoxStyle.Exclamation + MsgBoxStyle.OKOnly, RENVEVIAAppName)
+                MsgBox(ErrString, MsgBoxStyle.Exclamation + MsgBoxStyle.OKOnly, AFTAppName)
                 With TXT_LengthToCG
                     If .Enabled And .Visible Then
                         If .Enabled And .Visible Then .Focus()
@@ -644,7 +644,7 @@ get_out:
 
             If CSingle(TXT_SpringConstant.Text) < 0 Then
                 ErrString = "Spring Constant must be greater than or equal to zero."
-                MsgBox(ErrString, MsgBoxStyle.Exclamation + MsgBoxStyle.OKOnly, RENVEVIAAppName)
+                MsgBox(ErrString, MsgBoxStyle.Exclamation + MsgBoxStyle.OKOnly, AFTAppName)
                 With TXT_SpringConstant
                     If .Enabled And .Visible Then
                         If .Enabled And .Visible Then .Focus()
@@ -677,7 +677,7 @@ get_out:
                 ' most 1e-6. For example, spring constant 0.0 with torque 3 shows this message.
                 ErrString = "If the Spring Constant is zero, then the Spring Torque " & _
                  "With Valve Closed must also be zero."
-                MsgBox(ErrString, MsgBoxStyle.Exclamation + MsgBoxStyle.OKOnly, RENVEVIAAppName)
+                MsgBox(ErrString, MsgBoxStyle.Exclamation + MsgBoxStyle.OKOnly, AFTAppName)
                 With TXT_ValveClosedTorque
                     If .Enabled And .Visible Then
                         If .Enabled And .Visible Then .Focus()
@@ -691,7 +691,7 @@ get_out:
             If CSingle(TXT_ValveClosedTorque.Text) < 0 Then
                 ErrString = "Spring torque when valve is closed must be greater " & _
                  "than or equal to zero."
-                MsgBox(ErrString, MsgBoxStyle.Exclamation + MsgBoxStyle.OKOnly, RENVEVIAAppName)
+                MsgBox(ErrString, MsgBoxStyle.Exclamation + MsgBoxStyle.OKOnly, AFTAppName)
                 With TXT_ValveClosedTorque
                     If .Enabled And .Visible Then
                         If .Enabled And .Visible Then .Focus()

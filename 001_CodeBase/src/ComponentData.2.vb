@@ -162,7 +162,7 @@ Partial Module ComponentData
         ReDim Preserve JctObj(MaxJctIndex)
         ' When only the type is wanted, the existing object at JctIndex is reused, so it must
         ' already exist.
-        If Not OnlyJctType Then JctObj(JctIndex) = New JunctionCommon
+        If Not OnlyJctType Then JctObj(JctIndex) = New CJctCommon
 
         ' Initialize a few variables tha may be used in the ExtrasDelimitedString
         JctObj(JctIndex).InitializeJctType(JctTypeFromString)
@@ -179,7 +179,7 @@ Partial Module ComponentData
             Select Case JctTypeFromString
                 Case JctTypeEnum.AREA_CHANGE
                     ReDim Preserve JctAreaChange(typenum)
-                    ' The per-type entry and JctObj(JctIndex) are the same JunctionCommon object,
+                    ' The per-type entry and JctObj(JctIndex) are the same CJctCommon object,
                     ' so a change through either one shows in both.
                     JctAreaChange(typenum) = JctObj(JctIndex)
                 Case JctTypeEnum.BRANCH

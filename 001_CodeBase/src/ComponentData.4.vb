@@ -173,9 +173,9 @@ Partial Module ComponentData
                     objChangeType = objtypeBoth
                 End If
             Else
-                ' Only N or NO, after ToUpperRENVEVIA, skip the row. Any other text, such as Y or
+                ' Only N or NO, after ToUpperAFT, skip the row. Any other text, such as Y or
                 ' X, marks it for processing.
-                If CommonStrings.ToUpperRENVEVIA(CellText1) = "N" Or CommonStrings.ToUpperRENVEVIA(CellText1) = "NO" Then
+                If CommonStrings.ToUpperAFT(CellText1) = "N" Or CommonStrings.ToUpperAFT(CellText1) = "NO" Then
                     ChangeProcessed = False
                 Else
                     ChangeProcessed = True
@@ -819,39 +819,39 @@ Partial Module ComponentData
 
             'Put the change errors at the beginning 
             If NChangeErrors > 0 Then
-                If .LST_Info.Items.Count > 0 Then .LST_Info.RENVEVIAListAdd(" ")
+                If .LST_Info.Items.Count > 0 Then .LST_Info.AFTListAdd(" ")
                 If NChangeErrors = 1 Then
-                    .LST_Info.RENVEVIAListAdd("The following error occurred processing the changes.")
+                    .LST_Info.AFTListAdd("The following error occurred processing the changes.")
                 Else
-                    .LST_Info.RENVEVIAListAdd("The following " & CommonStrings.ToSTR(NChangeErrors) & " ERROR(S) occurred processing the changes.")
+                    .LST_Info.AFTListAdd("The following " & CommonStrings.ToSTR(NChangeErrors) & " ERROR(S) occurred processing the changes.")
                 End If
-                .LST_Info.RENVEVIAListAdd(" ")
+                .LST_Info.AFTListAdd(" ")
                 For I = 1 To NChangeErrors
-                    .LST_Info.RENVEVIAListAdd(ChangeErrLines(I))
+                    .LST_Info.AFTListAdd(ChangeErrLines(I))
                 Next I
             End If
 
             'Now put Completed changes
             If .LST_Info.Items.Count > 0 Then
-                .LST_Info.RENVEVIAListAdd(" ")
-                .LST_Info.RENVEVIAListAdd(New String("="c, 50))
-                .LST_Info.RENVEVIAListAdd(" ")
+                .LST_Info.AFTListAdd(" ")
+                .LST_Info.AFTListAdd(New String("="c, 50))
+                .LST_Info.AFTListAdd(" ")
             End If
 
             ' Zero changes also use the singular heading, followed by the NONE line.
             If NChanges <= 1 Then
-                .LST_Info.RENVEVIAListAdd("The following change was made.")
+                .LST_Info.AFTListAdd("The following change was made.")
             ElseIf NChanges > 1 Then
-                .LST_Info.RENVEVIAListAdd("The following " & CommonStrings.ToSTR(NChanges) & " changes were made.")
+                .LST_Info.AFTListAdd("The following " & CommonStrings.ToSTR(NChanges) & " changes were made.")
             End If
 
-            .LST_Info.RENVEVIAListAdd(" ")
+            .LST_Info.AFTListAdd(" ")
             If NChanges = 0 Then
-                .LST_Info.RENVEVIAListAdd("***** NONE *****")
+                .LST_Info.AFTListAdd("***** NONE *****")
             End If
 
             For I = 1 To NChanges
-                .LST_Info.RENVEVIAListAdd(ChngScen(I))
+                .LST_Info.AFTListAdd(ChngScen(I))
             Next I
 
             .ShowData(0, 0, True)

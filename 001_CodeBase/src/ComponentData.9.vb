@@ -431,7 +431,7 @@ Partial Module ComponentData
     ''' units 6. The first call that returns True ends the search. If none match, the list index is
     ''' left as it was.
     ''' </summary>
-    Public Sub SetListIndexToUnits(ByRef ListBox As RENVEVIAComboBox, ByRef InputUnits As String)
+    Public Sub SetListIndexToUnits(ByRef ListBox As AFTComboBox, ByRef InputUnits As String)
 
         If Change_ComboBox_ListIndex(ListBox, InputUnits, False, False, False) Then Exit Sub
         If Change_ComboBox_ListIndex(ListBox, ParameterData.PreferredUnits(0), False, False, False) Then Exit Sub
@@ -439,7 +439,7 @@ Partial Module ComponentData
 
     End Sub
     ''' <summary>
-    ''' This uses the same fallback order as the RENVEVIAComboBox overload.
+    ''' This uses the same fallback order as the AFTComboBox overload.
     ''' </summary>
     Public Sub SetListIndexToUnits(ByRef ListBox As RENVEVIAUnitComboBox, ByRef InputUnits As String)
 

@@ -193,8 +193,8 @@ Partial Module ComponentData
         ' One temporary pipe object and one temporary junction object are reused for every row, so
         ' each ParseData overwrites the previous row's values. Only Number is read after each
         ' parse.
-        Dim PipeOnVRLayer As New Pipe_Cls
-        Dim JctOnVRLayer As New JunctionCommon
+        Dim PipeOnVRLayer As New CPipe
+        Dim JctOnVRLayer As New CJctCommon
         ' These shared selections are emptied and rebuilt from ListToConvert, so whatever was
         ' selected before is lost.
         CurrentPipeSelectedParameters.Clear()

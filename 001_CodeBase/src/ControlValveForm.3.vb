@@ -114,7 +114,7 @@ Partial Class ControlValveForm
         End If
 
         Dim OverrideFunction As Integer
-        OverrideFunction = CMB_OverrideFunction.RENVEVIAListSelectedValue()
+        OverrideFunction = CMB_OverrideFunction.AFTListSelectedValue()
         Select Case OverrideFunction
             Case 1, 2
                 OPT_OverrideType_Head.Enabled = True
@@ -244,7 +244,7 @@ Partial Class ControlValveForm
                             ' Override option 0 means head or volumetric flow, and any other value
                             ' means pressure or mass flow, matching the relabeled radio buttons.
                             If UseControlValveOverrides And .Cols = 4 Then
-                                Select Case CMB_OverrideFunction.RENVEVIAListSelectedValue()
+                                Select Case CMB_OverrideFunction.AFTListSelectedValue()
                                     Case cvoverrideFunctionEnum.cvoverrideFunctionHighOutletPressure, cvoverrideFunctionEnum.cvoverrideFunctionLowInletPressure
                                         If GetOption(FRM_Override, -1) = 0 Then
                                             .TextMatrix(0, 3) = "Ovrd Head " & vbCrLf & "(" & Me.CMB_OverrideUnits.Text & ")"
@@ -274,7 +274,7 @@ Partial Class ControlValveForm
                             End Select
 
                             If UseControlValveOverrides And .Cols = 4 Then
-                                Select Case CMB_OverrideFunction.RENVEVIAListSelectedValue()
+                                Select Case CMB_OverrideFunction.AFTListSelectedValue()
                                     Case cvoverrideFunctionEnum.cvoverrideFunctionHighOutletPressure, cvoverrideFunctionEnum.cvoverrideFunctionLowInletPressure
                                         If GetOption(FRM_Override, -1) = 0 Then
                                             .TextMatrix(0, 3) = "% Ovrd Head " & vbCrLf & "of Steady State"
@@ -338,7 +338,7 @@ Partial Class ControlValveForm
                             End Select
 
                             If UseControlValveOverrides And .Cols = 4 Then
-                                Select Case CMB_OverrideFunction.RENVEVIAListSelectedValue()
+                                Select Case CMB_OverrideFunction.AFTListSelectedValue()
                                     Case cvoverrideFunctionEnum.cvoverrideFunctionHighOutletPressure, cvoverrideFunctionEnum.cvoverrideFunctionLowInletPressure
                                         If GetOption(FRM_Override, -1) = 0 Then
                                             .TextMatrix(0, 3) = "Ovrd Head " & vbCrLf & "(" & Me.CMB_OverrideUnits.Text & ")"
@@ -366,7 +366,7 @@ Partial Class ControlValveForm
                             End Select
 
                             If UseControlValveOverrides And .Cols = 4 Then
-                                Select Case CMB_OverrideFunction.RENVEVIAListSelectedValue()
+                                Select Case CMB_OverrideFunction.AFTListSelectedValue()
                                     Case cvoverrideFunctionEnum.cvoverrideFunctionHighOutletPressure, cvoverrideFunctionEnum.cvoverrideFunctionLowInletPressure
                                         If GetOption(FRM_Override, -1) = 0 Then
                                             .TextMatrix(0, 3) = "% Ovrd Head " & vbCrLf & "of Steady State"

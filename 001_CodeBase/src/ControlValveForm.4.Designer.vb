@@ -6,10 +6,10 @@ Partial Friend Class ControlValveForm
     Public WithEvents FRM_ApplyTransient As System.Windows.Forms.GroupBox
     Public WithEvents _FRM_TabFolder_2 As System.Windows.Forms.Panel
     Public WithEvents TAB_Transient As C1.Win.C1Command.C1DockingTabPage
-    Public WithEvents CMB_AutofillGrid As RENVEVIAComboBox
+    Public WithEvents CMB_AutofillGrid As AFTComboBox
     Public WithEvents BTN_AutofillGrid As System.Windows.Forms.Button
     Public WithEvents TXT_Check As System.Windows.Forms.TextBox
-    Public WithEvents CMB_FlowAreaUnits As RENVEVIAComboBox
+    Public WithEvents CMB_FlowAreaUnits As AFTComboBox
     Public WithEvents BTN_ShowCVOpenPctGraph As System.Windows.Forms.Button
     Public WithEvents GRD_PctOpen As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
     Public WithEvents BTN_EditLossGrid As System.Windows.Forms.Button
@@ -23,8 +23,8 @@ Partial Friend Class ControlValveForm
     Public WithEvents OPT_InitialPressure_Head As System.Windows.Forms.RadioButton
     Public WithEvents OPT_InitialPressure_Pressure As System.Windows.Forms.RadioButton
     Public WithEvents TXT_InitialPressure As System.Windows.Forms.TextBox
-    Public WithEvents CMB_InitialPressureUnits As RENVEVIAComboBox
-    Public WithEvents CMB_InitialTemperatureUnits As RENVEVIAComboBox
+    Public WithEvents CMB_InitialPressureUnits As AFTComboBox
+    Public WithEvents CMB_InitialTemperatureUnits As AFTComboBox
     Public WithEvents TXT_InitialTemperature As System.Windows.Forms.TextBox
     Public WithEvents LBL_InitialTemperature As System.Windows.Forms.Label
     Public WithEvents LBL_InitialPressure As System.Windows.Forms.Label
@@ -33,7 +33,7 @@ Partial Friend Class ControlValveForm
     Public WithEvents LBL_DesignFactor As System.Windows.Forms.Label
     Public WithEvents FRM_Design As System.Windows.Forms.GroupBox
     Public WithEvents CHK_DefaultIconSize As System.Windows.Forms.CheckBox
-    Public WithEvents CMB_IconSize As RENVEVIAComboBox
+    Public WithEvents CMB_IconSize As AFTComboBox
     Public WithEvents BTN_ChangeIcon As System.Windows.Forms.Button
     Public WithEvents LBL_IconSize As System.Windows.Forms.Label
     Public WithEvents IMG_Icon As System.Windows.Forms.PictureBox
@@ -50,14 +50,14 @@ Partial Friend Class ControlValveForm
     Public WithEvents OPT_Optimize_Optimize As System.Windows.Forms.RadioButton
     Public WithEvents OPT_Optimize_DoNotOptimize As System.Windows.Forms.RadioButton
     Public WithEvents FRM_Sizing As System.Windows.Forms.GroupBox
-    Public WithEvents LST_CVList As RENVEVIAListBox
-    Public WithEvents LST_Constraints As RENVEVIACheckedListBox
+    Public WithEvents LST_CVList As AFTListBox
+    Public WithEvents LST_Constraints As AFTCheckedListBox
     Public WithEvents OPT_Linking_LinkTo As System.Windows.Forms.RadioButton
     Public WithEvents OPT_Linking_LinkBasis As System.Windows.Forms.RadioButton
     Public WithEvents OPT_Linking_NoLink As System.Windows.Forms.RadioButton
-    Public WithEvents CMB_LinkToCV As RENVEVIAComboBox
+    Public WithEvents CMB_LinkToCV As AFTComboBox
     Public WithEvents FRM_Linking As System.Windows.Forms.GroupBox
-    Public WithEvents LST_CostsInfo As RENVEVIAListBox
+    Public WithEvents LST_CostsInfo As AFTListBox
     Public WithEvents BTN_SetJctCost As System.Windows.Forms.Button
     Public WithEvents BTN_SelectConstraint_Invert As System.Windows.Forms.Button
     Public WithEvents BTN_SelectConstraint_All As System.Windows.Forms.Button

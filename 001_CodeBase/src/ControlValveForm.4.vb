@@ -234,7 +234,7 @@ Partial Friend Class ControlValveForm
 			'Couldn't use this code to prevent tab changes with invalid data, so we have to check the
 			' grid for data validity here
 			If FormJctObj.JControlValve.SteadyTransientConsistent(FormJctObj, ErrMsg) = False Then
-                MsgBox(ErrMsg, MsgBoxStyle.Exclamation, GlobalMod.RENVEVIAAppName)
+                MsgBox(ErrMsg, MsgBoxStyle.Exclamation, GlobalMod.AFTAppName)
 				UnloadJctData = False
 				Exit Function
 			End If
@@ -308,7 +308,7 @@ Partial Friend Class ControlValveForm
 
             If IsAutomatedSizingUsedAny() = True Then
                 .ClearConstraints()
-                Dim ListItem As CodeBase.RENVEVIAListItem
+                Dim ListItem As CodeBase.AFTListItem
                 ' Constraints are rebuilt from the checked items only while automated sizing is in
                 ' use. Otherwise the existing constraint list is kept unchanged.
                 For Each ListItem In LST_Constraints.CheckedItems
@@ -357,7 +357,7 @@ Partial Friend Class ControlValveForm
 		End If
 
 		If Len(ErrMsg) > 0 Then
-            MsgBox(ErrMsg, MsgBoxStyle.Exclamation, GlobalMod.RENVEVIAAppName)
+            MsgBox(ErrMsg, MsgBoxStyle.Exclamation, GlobalMod.AFTAppName)
 			With CMB_AutofillGrid
 				If .Visible = True And .Enabled = True Then .Focus()
 			End With
@@ -378,7 +378,7 @@ Partial Friend Class ControlValveForm
 
 			If DataPresent = True Then
 				ErrMsg = "Overwrite existing percentage data?"
-                Response = MsgBox(ErrMsg, MsgBoxStyle.Question + MsgBoxStyle.OkCancel, GlobalMod.RENVEVIAAppName)
+                Response = MsgBox(ErrMsg, MsgBoxStyle.Question + MsgBoxStyle.OkCancel, GlobalMod.AFTAppName)
 				If Response = MsgBoxResult.Cancel Then Exit Sub
 			End If
 
@@ -467,7 +467,7 @@ Partial Friend Class ControlValveForm
 			' The message appears only when the old name is gone and other lists still exist.
 			If LST_CVList.SelectedIndex < 0 And LST_CVList.Items.Count > 0 Then
 				OldListName = "Control Valve List " & OldListName & " was deleted. No List is currently specified for this control valve."
-                MsgBox(OldListName, MsgBoxStyle.Information, GlobalMod.RENVEVIAAppName)
+                MsgBox(OldListName, MsgBoxStyle.Information, GlobalMod.AFTAppName)
 			End If
 		End If
 
@@ -476,11 +476,11 @@ Partial Friend Class ControlValveForm
 
 			' Checked constraints are saved by name before LoadConstraintList rebuilds the list.
 			' SelItems is 1-based, and slot 0 is unused.
-			For I = 0 To .RENVEVIAList.Count - 1
+			For I = 0 To .AFTList.Count - 1
 				If .GetItemChecked(I) = True Then
 					NumSel = NumSel + 1
 					ReDim Preserve SelItems(NumSel)
-					SelItems(NumSel) = LST_Constraints.RENVEVIAList(I).Name
+					SelItems(NumSel) = LST_Constraints.AFTList(I).Name
 				End If
 			Next
 		End With

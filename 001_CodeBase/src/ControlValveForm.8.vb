@@ -65,7 +65,7 @@ Partial Friend Class ControlValveForm
 		' Data entry to the top of the Same As list.
 		TestIndex = ScenarioMgr.FindParentArrayIndex(1, JctObj(CurrentJctIndex).Number)
 		If TestIndex > 0 Then
-			CMB_SameAs.RENVEVIAListInsert(0, "Parent Junction Data", TestIndex)
+			CMB_SameAs.AFTListInsert(0, "Parent Junction Data", TestIndex)
 			' Leaves nothing selected, so the inserted entry is offered but not chosen.
 			CMB_SameAs.SelectedIndex = -1
 		End If
@@ -112,7 +112,7 @@ Partial Friend Class ControlValveForm
         '* Turn off codezero if user selects undefined field message while data is unconverged.
         With LST_Undefined
             ' Any selection is cleared at once, so the list only displays messages.
-            If .RENVEVIAList.Count > 0 Then .SelectedIndex = -1
+            If .AFTList.Count > 0 Then .SelectedIndex = -1
         End With
 	End Sub
 	
@@ -160,7 +160,7 @@ Partial Friend Class ControlValveForm
 
         If EXE_Mode Then On Error Resume Next
 
-        Dim itmx As RENVEVIAListItem
+        Dim itmx As AFTListItem
 
         With FormJctObj.JControlValve
             '* ****** Valve Type Tab ******
@@ -236,7 +236,7 @@ Partial Friend Class ControlValveForm
 
             '* ****** Valve Overides Tab ******
             If UseControlValveOverrides Then
-                .OverrideFunction = CMB_OverrideFunction.RENVEVIAListSelectedValue()
+                .OverrideFunction = CMB_OverrideFunction.AFTListSelectedValue()
                 ' Only CheckState 1 sets 1, so an indeterminate box stores 0, unlike the checks
                 ' above.
                 If CHK_OverrideAtSteady.CheckState = 1 Then
@@ -362,7 +362,7 @@ Partial Friend Class ControlValveForm
             CurrentIndex = GetCVListIndex(LST_CVList.Text)
             ' CV list entries are 1-based, from 1 to NumCVsInList.
             For CurrentIndex2 = 1 To CVLists(CurrentIndex).NumCVsInList
-                CMB_CustomList.RENVEVIAListAdd(CVLists(CurrentIndex).CVName(CurrentIndex2), CUSTOM.GetCustomCompIndex((CVLists(CurrentIndex).CVName(CurrentIndex2))))
+                CMB_CustomList.AFTListAdd(CVLists(CurrentIndex).CVName(CurrentIndex2), CUSTOM.GetCustomCompIndex((CVLists(CurrentIndex).CVName(CurrentIndex2))))
             Next
             If (Not EmptyString(CurrentCustomName)) And (CurrentCustomName <> "") Then
                 ' A result of 0 means the previous custom name is not in the new list. The user is
@@ -371,7 +371,7 @@ Partial Friend Class ControlValveForm
                 If JustOneFlag = 0 Then
                     LoadString = "The current custom junction is not included in the control valve list selected." 
                     LoadString = LoadString & vbCrLf & "  " & CurrentCustomName
-                    MsgBox(LoadString, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+                    MsgBox(LoadString, MsgBoxStyle.Exclamation, AFTAppName)
                     CMB_CustomList.SelectedIndex = 0
                 End If
             Else
@@ -422,11 +422,11 @@ Partial Friend Class ControlValveForm
 		
 		With CMB_AutofillGrid
 			.BindStart()
-			.RENVEVIAListAdd("1",NO_ITEM)
-            .RENVEVIAListAdd("2", NO_ITEM)
-			.RENVEVIAListAdd("5",NO_ITEM)
-			.RENVEVIAListAdd("10",NO_ITEM)
-			.RENVEVIAListAdd("25",NO_ITEM)
+			.AFTListAdd("1",NO_ITEM)
+            .AFTListAdd("2", NO_ITEM)
+			.AFTListAdd("5",NO_ITEM)
+			.AFTListAdd("10",NO_ITEM)
+			.AFTListAdd("25",NO_ITEM)
 			.BindEnd()
             ' Preselects 10 from the list above.
             .Text = "10"
@@ -518,17 +518,17 @@ Partial Friend Class ControlValveForm
 			FRM_Override.Visible = True
 			With CMB_OverrideFunction
 				.BindStart()
-				.RENVEVIAListAdd("No Override Function", cvoverrideFunctionEnum.cvoverrideFunctionNone)
+				.AFTListAdd("No Override Function", cvoverrideFunctionEnum.cvoverrideFunctionNone)
 				Select Case GetOption(FRM_ValveType, -1)
 					Case 0
-						.RENVEVIAListAdd("Low Inlet Pressure", cvoverrideFunctionEnum.cvoverrideFunctionLowInletPressure)
-						.RENVEVIAListAdd("High Flowrate", cvoverrideFunctionEnum.cvoverrideFunctionHighFlow)
+						.AFTListAdd("Low Inlet Pressure", cvoverrideFunctionEnum.cvoverrideFunctionLowInletPressure)
+						.AFTListAdd("High Flowrate", cvoverrideFunctionEnum.cvoverrideFunctionHighFlow)
 					Case 1
-						.RENVEVIAListAdd("High Outlet Pressure", cvoverrideFunctionEnum.cvoverrideFunctionHighOutletPressure)
-						.RENVEVIAListAdd("High Flowrate", cvoverrideFunctionEnum.cvoverrideFunctionHighFlow)
+						.AFTListAdd("High Outlet Pressure", cvoverrideFunctionEnum.cvoverrideFunctionHighOutletPressure)
+						.AFTListAdd("High Flowrate", cvoverrideFunctionEnum.cvoverrideFunctionHighFlow)
 					Case 2
-						.RENVEVIAListAdd("Low Inlet Pressure", cvoverrideFunctionEnum.cvoverrideFunctionLowInletPressure)
-						.RENVEVIAListAdd("High Outlet Pressure", cvoverrideFunctionEnum.cvoverrideFunctionHighOutletPressure)
+						.AFTListAdd("Low Inlet Pressure", cvoverrideFunctionEnum.cvoverrideFunctionLowInletPressure)
+						.AFTListAdd("High Outlet Pressure", cvoverrideFunctionEnum.cvoverrideFunctionHighOutletPressure)
 					Case 3
 						'Do nothing
 				End Select
@@ -632,13 +632,13 @@ Partial Friend Class ControlValveForm
         With CMB_EventParameter_FirstEvent
             ' Skipped when nothing is selected. The last argument is 0 for the first event and 1
             ' for the second.
-            If .SelectedIndex >= 0 Then LoadFieldsforEvent(CMB_EventParameter_FirstEvent.RENVEVIAListSelectedValue(), FRM_EventTab_FirstEvent, Me, 0)
+            If .SelectedIndex >= 0 Then LoadFieldsforEvent(CMB_EventParameter_FirstEvent.AFTListSelectedValue(), FRM_EventTab_FirstEvent, Me, 0)
         End With
 	End Sub
 	
 	Private Sub CMB_EventParameter_SecondEvent_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CMB_EventParameter_SecondEvent.SelectedIndexChanged
         With CMB_EventParameter_SecondEvent
-            If .SelectedIndex >= 0 Then LoadFieldsforEvent(CMB_EventParameter_SecondEvent.RENVEVIAListSelectedValue(), FRM_EventTab_SecondEvent, Me, 1)
+            If .SelectedIndex >= 0 Then LoadFieldsforEvent(CMB_EventParameter_SecondEvent.AFTListSelectedValue(), FRM_EventTab_SecondEvent, Me, 1)
         End With
 	End Sub
 	

@@ -242,7 +242,7 @@ Partial Friend Class ControlValveForm
         Dim unitsText As String = CMB_OverrideUnits.Text
         ' Functions 1 and 2 take head or pressure units, and 3 takes flow units. Any other value
         ' leaves the units list as it was. The flow lists do not restore the previous unit.
-        Select Case CMB_OverrideFunction.RENVEVIAListSelectedValue
+        Select Case CMB_OverrideFunction.AFTListSelectedValue
             Case 1, 2
                 Load_Length_Units(CMB_OverrideUnits)
                 SetListIndexToUnits(CMB_OverrideUnits, unitsText)
@@ -257,7 +257,7 @@ Partial Friend Class ControlValveForm
     Private Sub OPT_OverrideType_Pressure_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OPT_OverrideType_Pressure.CheckedChanged
         If EXE_Mode Then On Error Resume Next
         Dim unitsText As String = CMB_OverrideUnits.Text
-        Select Case CMB_OverrideFunction.RENVEVIAListSelectedValue
+        Select Case CMB_OverrideFunction.AFTListSelectedValue
             Case 1, 2
                 Load_Pressure_Units(CMB_OverrideUnits)
                 SetListIndexToUnits(CMB_OverrideUnits, unitsText)

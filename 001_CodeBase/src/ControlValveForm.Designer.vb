@@ -40,7 +40,7 @@ Partial Class ControlValveForm
 
     Public WithEvents BTN_OK As System.Windows.Forms.Button
     Public WithEvents TXT_Elevation As System.Windows.Forms.TextBox
-    Public WithEvents CMB_ElevationUnits As RENVEVIAComboBox
+    Public WithEvents CMB_ElevationUnits As AFTComboBox
     Public WithEvents TXT_ElevationOut As System.Windows.Forms.TextBox
     Public WithEvents CHK_ElevationSame As System.Windows.Forms.CheckBox
     Public WithEvents LBL_ElevationIn As System.Windows.Forms.Label
@@ -51,21 +51,21 @@ Partial Class ControlValveForm
     Public WithEvents LBL_DownstreamPipe As System.Windows.Forms.Label
     Public WithEvents LBL_UpstreamPipe As System.Windows.Forms.Label
     Public WithEvents FRM_Pipes As System.Windows.Forms.GroupBox
-    Public WithEvents CMB_SameAs As RENVEVIAComboBox
+    Public WithEvents CMB_SameAs As AFTComboBox
     Public WithEvents BTN_Jump As System.Windows.Forms.Button
-    Public WithEvents CMB_Name As RENVEVIAComboBox
+    Public WithEvents CMB_Name As AFTComboBox
     Public WithEvents BTN_Cancel As System.Windows.Forms.Button
     Public WithEvents BTN_Help As System.Windows.Forms.Button
     Public WithEvents TXT_JctNumber As System.Windows.Forms.TextBox
-    Public WithEvents CMB_CustomList As RENVEVIAComboBox
+    Public WithEvents CMB_CustomList As AFTComboBox
     Public WithEvents OPT_OverrideStagnation_Stagnation As System.Windows.Forms.RadioButton
     Public WithEvents OPT_OverrideStagnation_Static As System.Windows.Forms.RadioButton
     Public WithEvents FRM_OverrideStagnation As System.Windows.Forms.Panel
     Public WithEvents TXT_OverrideValue As System.Windows.Forms.TextBox
-    Public WithEvents CMB_OverrideUnits As RENVEVIAComboBox
+    Public WithEvents CMB_OverrideUnits As AFTComboBox
     Public WithEvents OPT_OverrideType_Head As System.Windows.Forms.RadioButton
     Public WithEvents OPT_OverrideType_Pressure As System.Windows.Forms.RadioButton
-    Public WithEvents CMB_OverrideFunction As RENVEVIAComboBox
+    Public WithEvents CMB_OverrideFunction As AFTComboBox
     Public WithEvents CHK_OverrideAtSteady As System.Windows.Forms.CheckBox
     Public WithEvents LBL_OverrideSetting As System.Windows.Forms.Label
     Public WithEvents FRM_Override As System.Windows.Forms.GroupBox
@@ -74,7 +74,7 @@ Partial Class ControlValveForm
     Public WithEvents OPT_Stagnation_Static As System.Windows.Forms.RadioButton
     Public WithEvents OPT_Stagnation_Stagnation As System.Windows.Forms.RadioButton
     Public WithEvents FRM_Stag As System.Windows.Forms.Panel
-    Public WithEvents CMB_ControlUnits As RENVEVIAComboBox
+    Public WithEvents CMB_ControlUnits As AFTComboBox
     Public WithEvents TXT_Control As System.Windows.Forms.TextBox
     Public WithEvents LBL_Control As System.Windows.Forms.Label
     Public WithEvents FRM_Control As System.Windows.Forms.GroupBox
@@ -88,7 +88,7 @@ Partial Class ControlValveForm
     Public WithEvents FRM_FailureOutlet As System.Windows.Forms.GroupBox
     Public WithEvents CHK_DefaultFailure As System.Windows.Forms.CheckBox
     Public WithEvents FRM_Action As System.Windows.Forms.GroupBox
-    Public WithEvents CMB_IDUnits As RENVEVIAComboBox
+    Public WithEvents CMB_IDUnits As AFTComboBox
     Public WithEvents TXT_ID As System.Windows.Forms.TextBox
     Public WithEvents BTN_IDInfo As System.Windows.Forms.Button
     Public WithEvents TXT_Xt As System.Windows.Forms.TextBox

@@ -354,7 +354,7 @@ Partial Friend Class CostDatabaseForm
 
         'Check if excel was started
         If ExcelApp Is Nothing Then 'Excel was not started properly
-            MsgBox("Excel could not be started.", MsgBoxStyle.Exclamation, GlobalMod.RENVEVIAAppName)
+            MsgBox("Excel could not be started.", MsgBoxStyle.Exclamation, GlobalMod.AFTAppName)
             Exit Sub
         End If
 
@@ -368,7 +368,7 @@ Partial Friend Class CostDatabaseForm
         'Get monetary units
         ExcelCostUnitsCell = CType(ExcelWkst.Cells(2, 2), Excel.Range)
         If ExcelCostUnitsCell.Value Is Nothing OrElse String.IsNullOrWhiteSpace(ExcelCostUnitsCell.Value.ToString()) = True Then
-            MsgBox("The selected spreadsheet is missing monetary units.", MsgBoxStyle.Exclamation, GlobalMod.RENVEVIAAppName)
+            MsgBox("The selected spreadsheet is missing monetary units.", MsgBoxStyle.Exclamation, GlobalMod.AFTAppName)
             ' Every early exit closes the workbook and quits Excel before returning, so no hidden
             ' Excel instance is left running.
             ExcelWkbk.Close()
@@ -380,7 +380,7 @@ Partial Friend Class CostDatabaseForm
 
             'Ensure monetary units exist in this database
             If GetUnitIndex(20, MonetaryUnit) < 1 Then
-                MsgBox("The selected spreadsheet has invalid monetary units:  """ & MonetaryUnit & """", MsgBoxStyle.Exclamation, GlobalMod.RENVEVIAAppName)
+                MsgBox("The selected spreadsheet has invalid monetary units:  """ & MonetaryUnit & """", MsgBoxStyle.Exclamation, GlobalMod.AFTAppName)
                 ExcelWkbk.Close()
                 ExcelApp.Quit()
                 Exit Sub
@@ -390,7 +390,7 @@ Partial Friend Class CostDatabaseForm
         'Get pipe units from spreadsheet
         ExcelLengthUnitsCell = CType(ExcelWkst.Cells(3, 2), Excel.Range)
         If ExcelLengthUnitsCell.Value Is Nothing OrElse String.IsNullOrWhiteSpace(ExcelLengthUnitsCell.Value.ToString()) = True Then
-            MsgBox("The selected spreadsheet is missing pipe measurement units.", MsgBoxStyle.Exclamation, GlobalMod.RENVEVIAAppName)
+            MsgBox("The selected spreadsheet is missing pipe measurement units.", MsgBoxStyle.Exclamation, GlobalMod.AFTAppName)
             ExcelWkbk.Close()
             ExcelApp.Quit()
             Exit Sub
@@ -408,7 +408,7 @@ Partial Friend Class CostDatabaseForm
             ElseIf GetUnitIndex(28, LengthUnit) > 0 Then
                 ImportCostPer = Optimization.costperEnum.costperWeight
             Else
-                MsgBox("The selected spreadsheet has invalid pipe measurement units:  """ & LengthUnit & """", MsgBoxStyle.Exclamation, GlobalMod.RENVEVIAAppName)
+                MsgBox("The selected spreadsheet has invalid pipe measurement units:  """ & LengthUnit & """", MsgBoxStyle.Exclamation, GlobalMod.AFTAppName)
                 ExcelWkbk.Close()
                 ExcelApp.Quit()
                 Exit Sub
@@ -451,7 +451,7 @@ Partial Friend Class CostDatabaseForm
 
         'Check for unsupported spreadsheet data 
         If MaterialNameCol = -1 OrElse MaterialSizeCol = -1 OrElse MaterialTypeCol = -1 Then
-            MsgBox("The selected spreadsheet has an invalid format.", MsgBoxStyle.Exclamation, GlobalMod.RENVEVIAAppName)
+            MsgBox("The selected spreadsheet has an invalid format.", MsgBoxStyle.Exclamation, GlobalMod.AFTAppName)
             ExcelWkbk.Close()
             ExcelApp.Quit()
             Exit Sub
@@ -685,14 +685,14 @@ Partial Friend Class CostDatabaseForm
         Loop
 
         'Set monetary units
-        CMB_MonetaryUnit.RENVEVIAListSetSelectedItem(MonetaryUnit, True)
+        CMB_MonetaryUnit.AFTListSetSelectedItem(MonetaryUnit, True)
 
         'Close spreadsheet
         ExcelWkbk.Close()
         ExcelApp.Quit()
 
         'Display successful message
-        MsgBox("Cost data import has completed.", MsgBoxStyle.Information, GlobalMod.RENVEVIAAppName)
+        MsgBox("Cost data import has completed.", MsgBoxStyle.Information, GlobalMod.AFTAppName)
     End Sub
     Private Function FindMaterialCostGroupIndex(ByVal MaterialName As String, ByVal MaterialSize As String, ByVal MaterialType As String) As Integer
         'Purpose:  This procedure returns the index of a material cost that meets the specified criteria (or zero if no cost was found).

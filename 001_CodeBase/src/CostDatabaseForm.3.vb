@@ -46,7 +46,7 @@ Partial Friend Class CostDatabaseForm
         If Err.Number <> False Then
             S = "The following error occurred while saving to file:" & vbCrLf & vbCrLf
             S = S & Space(6) & CMDialogErrorCheck(Err.Number)
-            MsgBox(S, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+            MsgBox(S, MsgBoxStyle.Exclamation, AFTAppName)
         Else
             Windows.Forms.Cursor.Current = Cursors.WaitCursor
             ' The summary tree is copied into the list box first, and the file gets one line per
@@ -61,8 +61,8 @@ Partial Friend Class CostDatabaseForm
             FileOpen(Filenum, FORMMDI.CMDialogSave.FileName, OpenMode.Output)
 
             With LST_Summary
-                For I = 0 To (.RENVEVIAList.Count - 1)
-                    PrintLine(Filenum, LST_Summary.RENVEVIAList(I).Name)
+                For I = 0 To (.AFTList.Count - 1)
+                    PrintLine(Filenum, LST_Summary.AFTList(I).Name)
                 Next I
             End With
 

@@ -323,7 +323,7 @@ Partial Friend Class CostDatabaseForm
                         End Select
                         Res = "A cost item for the previous material was not added because " & Res
                         Res = Res & vbCrLf & vbCrLf & "Please reselect the previous material and reenter the data as needed."
-                        MsgBox(Res, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+                        MsgBox(Res, MsgBoxStyle.Exclamation, AFTAppName)
                     End If
                 End If
             Next Column
@@ -365,13 +365,13 @@ Partial Friend Class CostDatabaseForm
 			If Len(TableName) > 0 Then TableNum = CostDB.GetScaleTableIndex("", TableName)
 			
 			If Len(TableName) = 0 Then
-				MsgBox("You did not enter a name for the table. Please enter a name.", MsgBoxStyle.Exclamation, RENVEVIAAppName)
+				MsgBox("You did not enter a name for the table. Please enter a name.", MsgBoxStyle.Exclamation, AFTAppName)
 				NewInputOK = False
 			ElseIf EmptyString(TableName) Then 
-				MsgBox("Invalid name. Please enter a different name.", MsgBoxStyle.Exclamation, RENVEVIAAppName)
+				MsgBox("Invalid name. Please enter a different name.", MsgBoxStyle.Exclamation, AFTAppName)
 				NewInputOK = False
 			ElseIf TableNum > 0 Then 
-				MsgBox("That name already exists. Please enter a different name.", MsgBoxStyle.Exclamation, RENVEVIAAppName)
+				MsgBox("That name already exists. Please enter a different name.", MsgBoxStyle.Exclamation, AFTAppName)
 				NewInputOK = False
 			Else
 				NewInputOK = True
@@ -413,7 +413,7 @@ ExitSub:
         ' A read-only file never offers to save. It only warns that changes will be discarded.
         If Not CostDBSaved And Not LBL_ReadOnly.Visible Then
             MsgText = "The Cost database has been modified. Do you want to save it?"
-            Msg = MsgBox(MsgText, MsgBoxStyle.Question Or MsgBoxStyle.YesNoCancel, RENVEVIAAppName)
+            Msg = MsgBox(MsgText, MsgBoxStyle.Question Or MsgBoxStyle.YesNoCancel, AFTAppName)
             If Msg = MsgBoxResult.Cancel Then Exit Sub
             If Msg = MsgBoxResult.Yes Then
                 Call BTN_Save_Click(BTN_Save, New System.EventArgs())
@@ -421,7 +421,7 @@ ExitSub:
                 If CostDBSaved = False Then Exit Sub
             End If
         ElseIf LBL_ReadOnly.Visible = True Then
-            MsgBox("Any changes made to the read-only file will be discarded.", MsgBoxStyle.Exclamation, RENVEVIAAppName)
+            MsgBox("Any changes made to the read-only file will be discarded.", MsgBoxStyle.Exclamation, AFTAppName)
         End If
 
         ' Indexes are rebuilt before the material, junction, loss and scale table data is cleared.
@@ -485,10 +485,10 @@ ExitSub:
 		If CostDB.TableIsUsed(TableName) Then
 			MsgText = "Table '" & TableName & "' is currently used as a scale table for some junctions or materials."
             MsgText = MsgText & " Delete table?"
-            Button = MsgBox(MsgText, MsgBoxStyle.Question Or MsgBoxStyle.YesNo Or MsgBoxStyle.DefaultButton2, RENVEVIAAppName)
+            Button = MsgBox(MsgText, MsgBoxStyle.Question Or MsgBoxStyle.YesNo Or MsgBoxStyle.DefaultButton2, AFTAppName)
 		Else
 			MsgText = "Delete '" & TableName & "' table?"
-            Button = MsgBox(MsgText, MsgBoxStyle.Question Or MsgBoxStyle.YesNo Or MsgBoxStyle.DefaultButton2, RENVEVIAAppName)
+            Button = MsgBox(MsgText, MsgBoxStyle.Question Or MsgBoxStyle.YesNo Or MsgBoxStyle.DefaultButton2, AFTAppName)
 		End If
 		
         If Button <> MsgBoxResult.Yes Then Exit Sub
@@ -564,11 +564,11 @@ ExitSub:
         ' Column 1 is the diameter (X) column, the only place a diameter may go.
         If GRD_ScaleTable.Col <> 1 Then
             Res = "The cursor must be in the diameter column in order to insert a diameter."
-            MsgBox(Res, MsgBoxStyle.Information, RENVEVIAAppName)
+            MsgBox(Res, MsgBoxStyle.Information, AFTAppName)
             Exit Sub
         ElseIf NumberOfPipeMaterials = 0 Then 
 			Res = "There are no materials in the pipe material database from which to choose. Cannot select a nominal diameter."
-			MsgBox(Res, MsgBoxStyle.Information, RENVEVIAAppName)
+			MsgBox(Res, MsgBoxStyle.Information, AFTAppName)
 			Exit Sub
 		End If
 
@@ -581,7 +581,7 @@ ExitSub:
             ' "Steel - ANSI" is chosen when present. Otherwise the first material in the list is
             ' used.
             result = Change_ComboBox_ListIndex(.CMB_Material, "Steel - ANSI", False, False, False)
-            If Not result And .CMB_Material.RENVEVIAList.Count > 0 Then .CMB_Material.SelectedIndex = 0
+            If Not result And .CMB_Material.AFTList.Count > 0 Then .CMB_Material.SelectedIndex = 0
             Call .ShowDiameter()
             Button = .ShowDialog()
             If Button = System.Windows.Forms.DialogResult.OK Then

@@ -166,7 +166,7 @@ Partial Friend Class CostDatabaseForm
                         End Select
                         WarningMessage = "A cost item for the previous fitting/loss was not added because " & WarningMessage
                         WarningMessage = WarningMessage & vbCrLf & vbCrLf & "Please reselect the previous fitting/loss item and reenter the data as needed."
-                        MsgBox(WarningMessage, vbExclamation + vbOKOnly, RENVEVIAAppName)
+                        MsgBox(WarningMessage, vbExclamation + vbOKOnly, AFTAppName)
                     End If
 
                 End If
@@ -545,7 +545,7 @@ Partial Friend Class CostDatabaseForm
 
             ' DefaultButton2 makes No the default answer, so pressing Enter does not delete
             ' anything.
-            MsgBoxAnswer = MsgBox(MBoxStr, MsgBoxStyle.YesNo + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2, RENVEVIAAppName)
+            MsgBoxAnswer = MsgBox(MBoxStr, MsgBoxStyle.YesNo + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2, AFTAppName)
 
             If MsgBoxAnswer = MsgBoxResult.Yes Then
                 'remove the cost item from the combined lists and data

@@ -96,7 +96,7 @@ Partial Friend Class CostDatabaseForm
             ' grid edits do not clear CostDBSaved.
             If (Not CostDBSaved Or ScaleTableGridChanged) And Not LBL_ReadOnly.Visible Then
                 Msg = "The Cost database has been modified. Do you want to save it?"
-                Ans = MsgBox(Msg, MsgBoxStyle.YesNoCancel + MsgBoxStyle.Question, RENVEVIAAppName)
+                Ans = MsgBox(Msg, MsgBoxStyle.YesNoCancel + MsgBoxStyle.Question, AFTAppName)
                 If Ans = System.Windows.Forms.DialogResult.Cancel Then
                     Exit Sub
                 ElseIf Ans = System.Windows.Forms.DialogResult.Yes Then
@@ -153,7 +153,7 @@ Partial Friend Class CostDatabaseForm
         If InStr(CostDBFilename, ".mcd") Then
             If Not MeansCostDataAvailable Then
                 System.Windows.Forms.Cursor.Current = Cursors.Default
-                MsgBox("You do not have a license to use Means Cost Database files.", MsgBoxStyle.Exclamation, RENVEVIAAppName)
+                MsgBox("You do not have a license to use Means Cost Database files.", MsgBoxStyle.Exclamation, AFTAppName)
                 LBL_CostFilename.Text = ""
                 Exit Sub
             Else
@@ -202,7 +202,7 @@ Partial Friend Class CostDatabaseForm
         Call SetFrameEnable(GoodFile)
         If Not GoodFile Then
             Msg = "This is not a valid cost database."
-            MsgBox(Msg, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+            MsgBox(Msg, MsgBoxStyle.Exclamation, AFTAppName)
             System.Windows.Forms.Cursor.Current = Cursors.Default
             LBL_NoDBMessage.Visible = True
             FileClose(FileNum)
@@ -292,7 +292,7 @@ Partial Friend Class CostDatabaseForm
                 Msg = Msg & vbCrLf & "Filename: " & EngineeringDBFilename
                 Msg = Msg & vbCrLf & "Description: " & SearchDBName
                 Msg = Msg & vbCrLf & "Please select the engineering database associated with this cost database."
-                MsgBox(Msg, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+                MsgBox(Msg, MsgBoxStyle.Exclamation, AFTAppName)
 
                 Call PromptForEngDB(EngineeringDBFilename, False, Response)
 
@@ -419,7 +419,7 @@ Partial Friend Class CostDatabaseForm
             ' Read-only loads never prompt. Grid edits are tracked apart from CostDBSaved.
             If (Not CostDBSaved Or ScaleTableGridChanged) And Not LBL_ReadOnly.Visible Then
                 Msg = "The Cost database has been modified. Do you want to save it?"
-                Ans = MsgBox(Msg, MsgBoxStyle.YesNoCancel + MsgBoxStyle.Question, RENVEVIAAppName)
+                Ans = MsgBox(Msg, MsgBoxStyle.YesNoCancel + MsgBoxStyle.Question, AFTAppName)
                 If Ans = System.Windows.Forms.DialogResult.Cancel Then
                     Exit Sub
                 ElseIf Ans = System.Windows.Forms.DialogResult.Yes Then
@@ -460,7 +460,7 @@ Partial Friend Class CostDatabaseForm
         If InStr(CostDBFilename, ".mcd") Then
             If Not MeansCostDataAvailable Then
                 System.Windows.Forms.Cursor.Current = Cursors.Default
-                MsgBox("You do not have a license to use Means Cost Database files.", MsgBoxStyle.Exclamation, RENVEVIAAppName)
+                MsgBox("You do not have a license to use Means Cost Database files.", MsgBoxStyle.Exclamation, AFTAppName)
                 LBL_CostFilename.Text = ""
                 Exit Sub
             Else
@@ -501,7 +501,7 @@ Partial Friend Class CostDatabaseForm
         Call SetFrameEnable(GoodFile)
         If Not GoodFile Then
             Msg = "This is not a valid cost database."
-            MsgBox(Msg, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+            MsgBox(Msg, MsgBoxStyle.Exclamation, AFTAppName)
             System.Windows.Forms.Cursor.Current = Cursors.Default
             LBL_NoDBMessage.Visible = True
             Exit Sub
@@ -580,7 +580,7 @@ Partial Friend Class CostDatabaseForm
                 Msg = Msg & vbCrLf & "Filename: " & EngineeringDBFilename
                 Msg = Msg & vbCrLf & "Description: " & SearchDBName
                 Msg = Msg & vbCrLf & "Please select the engineering database associated with this cost database."
-                MsgBox(Msg, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+                MsgBox(Msg, MsgBoxStyle.Exclamation, AFTAppName)
 
                 Call PromptForEngDB(EngineeringDBFilename, False, Response)
 

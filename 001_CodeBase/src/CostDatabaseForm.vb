@@ -31,7 +31,7 @@ Partial Friend Class CostDatabaseForm
     Public WithEvents OPT_CostType_NonMonetary As System.Windows.Forms.RadioButton
     Public WithEvents OPT_CostType_Monetary As System.Windows.Forms.RadioButton
     Public WithEvents TXT_Association As System.Windows.Forms.TextBox
-    Public WithEvents CMB_MonetaryUnit As RENVEVIAComboBox
+    Public WithEvents CMB_MonetaryUnit As AFTComboBox
     Public WithEvents TXT_Description As System.Windows.Forms.TextBox
     Public WithEvents TXT_Notes As System.Windows.Forms.TextBox
     Friend WithEvents mEditGrid As System.Windows.Forms.ContextMenuStrip

@@ -117,7 +117,7 @@ Partial Friend Class CurveFitConfigurationForm
                         tstr = "No Impeller Diameter was " & "specified."
                     End If
                     tstr = tstr & " Do you want to accept this configuration?"
-                    response = MsgBox(tstr, MsgBoxStyle.YesNo Or MsgBoxStyle.Question, RENVEVIAAppName)
+                    response = MsgBox(tstr, MsgBoxStyle.YesNo Or MsgBoxStyle.Question, AFTAppName)
                     If response = MsgBoxResult.No Then
                         Exit Sub
                     End If
@@ -132,7 +132,7 @@ Partial Friend Class CurveFitConfigurationForm
                                 ' Matches with no RPM or with unit-less diameters are allowed, so
                                 ' several unspecified configurations can coexist.
                                 If tempRPM <> -1 And UnitsExist(tempImpellerDiaUnits) Then
-                                    MsgBox("The RPM and Impeller Diameter specified is already configured", MsgBoxStyle.Exclamation, RENVEVIAAppName)
+                                    MsgBox("The RPM and Impeller Diameter specified is already configured", MsgBoxStyle.Exclamation, AFTAppName)
                                     Exit Sub
                                 End If
                             End If

@@ -240,7 +240,7 @@ Partial Friend Class CurveFitConfigurationForm
         If .CurveFitType = GlobalMod.curvefittypeEnums.curvefittypeXYInterpolation Then
             LoadCurveFitTypes(LST_CurveFitType, 2, True)
         End If
-        LST_CurveFitType.SelectedIndex = LST_CurveFitType.RENVEVIAListGetIndex(.CurveFitType)
+        LST_CurveFitType.SelectedIndex = LST_CurveFitType.AFTListGetIndex(.CurveFitType)
 
         ' All five slots are cleared so constants beyond NumCurveFitConsts keep no old values.
         ' More than five stored constants would overrun ConstVal.

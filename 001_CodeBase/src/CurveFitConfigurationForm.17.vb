@@ -72,7 +72,7 @@ Partial Friend Class CurveFitConfigurationForm
 		
 		Dim SearchIndex As Integer
         Dim ItemIndex As Integer
-        Dim cmb As RENVEVIAComboBox
+        Dim cmb As AFTComboBox
 		Dim FoundMatch As Boolean
 		
         cmb = CMB_RPM
@@ -93,7 +93,7 @@ Partial Friend Class CurveFitConfigurationForm
                     End If
                 Next SearchIndex
                 If FoundMatch Then
-                    cmb.RENVEVIAListAdd(CStr(mvarPumpConfig(ItemIndex).RPM), -1)
+                    cmb.AFTListAdd(CStr(mvarPumpConfig(ItemIndex).RPM), -1)
                 End If
             End If
         Next ItemIndex
@@ -107,7 +107,7 @@ Partial Friend Class CurveFitConfigurationForm
 		
 		Dim SearchIndex As Integer
         Dim ItemIndex As Integer
-        Dim cmb As RENVEVIAComboBox
+        Dim cmb As AFTComboBox
 		Dim FoundMatch As Boolean
 		
         cmb = CMB_ImpellerDia
@@ -125,7 +125,7 @@ Partial Friend Class CurveFitConfigurationForm
                     End If
                 Next SearchIndex
                 If FoundMatch Then
-                    cmb.RENVEVIAListAdd(CStr(mvarPumpConfig(ItemIndex).ImpellerDia), -1)
+                    cmb.AFTListAdd(CStr(mvarPumpConfig(ItemIndex).ImpellerDia), -1)
                 End If
             End If
         Next ItemIndex
@@ -295,7 +295,7 @@ Partial Friend Class CurveFitConfigurationForm
                 If ColDependantType(colcount) = colDependantTypeEnum.colDependantY Then
                     ' Only dependent-Y columns are listed. Each item carries its grid column
                     ' number, which ItemIsChecked takes as Parameter.
-                    .RENVEVIAListAdd(Me.GetColDataTypeStringForCol(colcount, False), colcount)
+                    .AFTListAdd(Me.GetColDataTypeStringForCol(colcount, False), colcount)
                 End If
             Next colcount
 			.BindEnd()
@@ -362,7 +362,7 @@ Partial Friend Class CurveFitConfigurationForm
         Dim index As Integer
 
         With LST_CurveFitComponents
-            index = LST_CurveFitComponents.RENVEVIAListGetIndex(Parameter)
+            index = LST_CurveFitComponents.AFTListGetIndex(Parameter)
             ItemIsChecked = .GetItemChecked(index)
         End With
     End Function
@@ -441,7 +441,7 @@ Partial Friend Class CurveFitConfigurationForm
         If LocalEditMode Then
             mvarFluidObj.IndependentVariableType = SourceFluidObj.IndependentVariableType
             If mvarFluidObj.IndependentVariableType <> independentTypeEnum.None Then
-                CMB_FluidPropertyIndependentVariable.SelectedIndex = CMB_FluidPropertyIndependentVariable.RENVEVIAListGetIndex(mvarFluidObj.IndependentVariableType)
+                CMB_FluidPropertyIndependentVariable.SelectedIndex = CMB_FluidPropertyIndependentVariable.AFTListGetIndex(mvarFluidObj.IndependentVariableType)
             End If
         End If
 
@@ -515,11 +515,11 @@ Partial Friend Class CurveFitConfigurationForm
         'Set data in controls.
         If LocalEditMode Then
             'Set the independent variable type combo box.
-            CMB_FluidPropertyIndependentVariable.SelectedIndex = CMB_FluidPropertyIndependentVariable.RENVEVIAListGetIndex(mvarFluidObj.IndependentVariableType)
+            CMB_FluidPropertyIndependentVariable.SelectedIndex = CMB_FluidPropertyIndependentVariable.AFTListGetIndex(mvarFluidObj.IndependentVariableType)
             'Load the edit fluid data from the raw data set and the fluid object's data fields.
             Me.LoadEditFluidData()
         Else
-            CMB_FluidPropertyIndependentVariable.SelectedIndex = CMB_FluidPropertyIndependentVariable.RENVEVIAListGetIndex(independentTypeEnum.None)
+            CMB_FluidPropertyIndependentVariable.SelectedIndex = CMB_FluidPropertyIndependentVariable.AFTListGetIndex(independentTypeEnum.None)
             'Setup empty grids:
             'The data grids (Y-data)
             Me.SetupPressDensityGrid()
@@ -538,9 +538,9 @@ Partial Friend Class CurveFitConfigurationForm
                     Select Case ColCurveFitConstants(ColCount).CurveFitType
                         Case curvefittypeEnums.curvefittypePolynomialFluid
                             'The variable K polynomial constant option is not an option for the viscosity.
-                            LST_CurveFitType.SelectedIndex = LST_CurveFitType.RENVEVIAListGetIndex(1)
+                            LST_CurveFitType.SelectedIndex = LST_CurveFitType.AFTListGetIndex(1)
                         Case Else
-                            LST_CurveFitType.SelectedIndex = LST_CurveFitType.RENVEVIAListGetIndex(CInt(ColCurveFitConstants(ColCount).CurveFitType))
+                            LST_CurveFitType.SelectedIndex = LST_CurveFitType.AFTListGetIndex(CInt(ColCurveFitConstants(ColCount).CurveFitType))
                     End Select
                 End If
 

@@ -83,7 +83,7 @@ Partial Friend Class CurveFitConfigurationForm
     Private Sub CMB_FluidPropertyIndependentVariable_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CMB_FluidPropertyIndependentVariable.SelectedIndexChanged
         ' The type is stored before the grid is set up, because the Select below branches on the
         ' stored value, not on the combo.
-        mvarFluidObj.IndependentVariableType = CMB_FluidPropertyIndependentVariable.RENVEVIAListSelectedValue
+        mvarFluidObj.IndependentVariableType = CMB_FluidPropertyIndependentVariable.AFTListSelectedValue
 
         ' During a load, the grid already holds entered data and the caller arranges the form
         ' itself, so clearing and the rebuild at the end are skipped.
@@ -142,7 +142,7 @@ Partial Friend Class CurveFitConfigurationForm
         With CMB_FluidPropertyIndependentVariable
             .BindStart()
             ' Only the temperature option is added, so index 0 is always that option.
-            .RENVEVIAListAdd(FluidIndVarText(FluidIndVarTemperature, True, 0), 0)
+            .AFTListAdd(FluidIndVarText(FluidIndVarTemperature, True, 0), 0)
             .BindEnd()
             If .SelectedIndex < 0 Then .SelectedIndex = 0
         End With
@@ -449,7 +449,7 @@ Partial Friend Class CurveFitConfigurationForm
                 ColCurveFitConstants(col).CurveFitType = .CurveFitType(ColPropertyObjIndex(col))
                 ' The list is set on every pass, so after the loop it shows the fit type of the
                 ' last column (NumDataCols).
-                LST_CurveFitType.SelectedIndex = LST_CurveFitType.RENVEVIAListGetIndex(ColCurveFitConstants(col).CurveFitType)
+                LST_CurveFitType.SelectedIndex = LST_CurveFitType.AFTListGetIndex(ColCurveFitConstants(col).CurveFitType)
                 ' All five slots are zeroed first, so constants beyond NumCurveFitConsts read as
                 ' zero rather than as leftovers from an earlier column.
                 For i = 0 To 4
@@ -668,17 +668,17 @@ Partial Friend Class CurveFitConfigurationForm
             '==========================================================================
             'Error was found, can not accept data as entered
             '==========================================================================
-        ElseIf Len(TXT_MaxTemp.Text) = 0 And CMB_FluidPropertyIndependentVariable.RENVEVIAListSelectedValue = FluidIndVarTemperature Then
+        ElseIf Len(TXT_MaxTemp.Text) = 0 And CMB_FluidPropertyIndependentVariable.AFTListSelectedValue = FluidIndVarTemperature Then
             With TXT_MaxTemp
                 If .Enabled And .Visible Then .Focus()
             End With
             ErrMessage = "A maximum temperature has not been specified."
-        ElseIf Len(TXT_MinTemp.Text) = 0 And CMB_FluidPropertyIndependentVariable.RENVEVIAListSelectedValue = FluidIndVarTemperature Then
+        ElseIf Len(TXT_MinTemp.Text) = 0 And CMB_FluidPropertyIndependentVariable.AFTListSelectedValue = FluidIndVarTemperature Then
             With TXT_MinTemp
                 If .Enabled And .Visible Then .Focus()
             End With
             ErrMessage = "A minimum temperature has not been specified."
-        ElseIf CSingle(TXT_MinTemp.Text, False, False) > CSingle(TXT_MaxTemp.Text, False, False) And CMB_FluidPropertyIndependentVariable.RENVEVIAListSelectedValue = FluidIndVarTemperature Then
+        ElseIf CSingle(TXT_MinTemp.Text, False, False) > CSingle(TXT_MaxTemp.Text, False, False) And CMB_FluidPropertyIndependentVariable.AFTListSelectedValue = FluidIndVarTemperature Then
             With TXT_MinTemp
                 If .Enabled And .Visible Then .Focus()
             End With
@@ -702,7 +702,7 @@ Partial Friend Class CurveFitConfigurationForm
         End If
 
         If Len(ErrMessage) > 0 Then
-            MsgBox(ErrMessage, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+            MsgBox(ErrMessage, MsgBoxStyle.Exclamation, AFTAppName)
             ReturnValue = False
         Else
             ReturnValue = True

@@ -213,8 +213,8 @@ Partial Friend Class CurveFitConfigurationForm
         ' value equals the data type's column wins, and -1 means no entry holds that column.
         nColumn = GetGridColForDataType(CurveDataType)
         With LST_CurveFitComponents
-            For nIndex = 0 To .RENVEVIAList.Count - 1
-                If (.RENVEVIAList.Item(nIndex).Value = nColumn) Then
+            For nIndex = 0 To .AFTList.Count - 1
+                If (.AFTList.Item(nIndex).Value = nColumn) Then
                     Return nIndex
                 End If
             Next
@@ -261,7 +261,7 @@ Partial Friend Class CurveFitConfigurationForm
         Call LoadCurveFitTypes(LST_CurveFitType, 0, True)
 
     End Sub
-    Private Sub LoadCurveFitTypes(ByRef ListName As RENVEVIAListBox, Optional ByRef SpecialType As Integer = 0, Optional ByRef SetListIndex As Boolean = True)
+    Private Sub LoadCurveFitTypes(ByRef ListName As AFTListBox, Optional ByRef SpecialType As Integer = 0, Optional ByRef SetListIndex As Boolean = True)
         '---populates a listbox to available curve fit types
         '   adds curve items for both header form and data type only selection
 
@@ -277,15 +277,15 @@ Partial Friend Class CurveFitConfigurationForm
             If (SpecialType = 0) Then
                 'add the general fits first (for polynomials and linear interpolation)
                 For i = 1 To 2
-                    .RENVEVIAListAdd(GetCurveFitTypeText(i), i)
+                    .AFTListAdd(GetCurveFitTypeText(i), i)
                 Next i
             Else
-                .RENVEVIAListAdd(GetCurveFitTypeText(SpecialType), SpecialType)
+                .AFTListAdd(GetCurveFitTypeText(SpecialType), SpecialType)
             End If
             .BindEnd()
             ' The first item is selected only when the list is not empty, so an empty list keeps
             ' no selection.
-            If (SetListIndex And .RENVEVIAList.Count > 0) Then
+            If (SetListIndex And .AFTList.Count > 0) Then
                 .SelectedIndex = 0
             End If
 
@@ -599,7 +599,7 @@ Partial Friend Class CurveFitConfigurationForm
                 If (CurrentEditGrid = EditGridEnum.editgridData) Then
                     Call ImportFile()
                 Else
-                    MsgBox("Cannot import to this grid.", MsgBoxStyle.Exclamation, GlobalMod.RENVEVIAAppName)
+                    MsgBox("Cannot import to this grid.", MsgBoxStyle.Exclamation, GlobalMod.AFTAppName)
                 End If
             Case mCopy.Name
                 Select Case CurrentEditGrid

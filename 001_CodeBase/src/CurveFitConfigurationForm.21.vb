@@ -205,7 +205,7 @@ Partial Friend Class CurveFitConfigurationForm
 
         ' Each case writes a fixed low/high pair, with low always below high. Any other selected
         ' value leaves both boxes as they were.
-        Select Case CMB_HIStandard.RENVEVIAListSelectedValue()
+        Select Case CMB_HIStandard.AFTListSelectedValue()
             Case 1
                 Me.TXT_PORLow.Text = 70
                 Me.TXT_PORHigh.Text = 120

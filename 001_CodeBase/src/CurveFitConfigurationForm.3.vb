@@ -5,14 +5,14 @@ Partial Class CurveFitConfigurationForm
 
     Public WithEvents LBL_MinTempUnits As System.Windows.Forms.Label
     Public WithEvents LBL_MaxTempUnits As System.Windows.Forms.Label
-    Public WithEvents CMB_UserRefDensityUnits As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_UserRefDensityUnits As CodeBase.AFTComboBox
     Public WithEvents LBL_RefDensityAllConfigs As System.Windows.Forms.Label
     Public WithEvents BTN_RefDesnityInfo As System.Windows.Forms.Button
     Public WithEvents TXT_SolidBulkMod As System.Windows.Forms.TextBox
-    Public WithEvents CMB_SolidBulkModUnits As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_SolidBulkModUnits As CodeBase.AFTComboBox
     Public WithEvents LBL_SolidBulkMod As System.Windows.Forms.Label
     Public WithEvents GRA_Curve_5 As C1.Win.C1Chart.C1Chart
-    Public WithEvents CMB_HIStandard As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_HIStandard As CodeBase.AFTComboBox
 
 #Region " DECLARATIONS "
 

@@ -84,7 +84,7 @@ Partial Friend Class CurveFitConfigurationForm
                                 End If
                                 MaxEffEnteredMsg = "The maximum pump efficiency entered is " & MaxEffEnteredStr & "%."
                                 MaxEffEnteredMsg = MaxEffEnteredMsg & " The largest possible value is 100%. Do you want to continue?"
-                                Response = [MsgBox](MaxEffEnteredMsg, MsgBoxStyle.OkCancel Or MsgBoxStyle.Question, RENVEVIAAppName)
+                                Response = [MsgBox](MaxEffEnteredMsg, MsgBoxStyle.OkCancel Or MsgBoxStyle.Question, AFTAppName)
                                 If Response = MsgBoxResult.Ok Then
                                     EfficiencyDataOK = True
                                 ElseIf Response = MsgBoxResult.Cancel Then
@@ -105,7 +105,7 @@ Partial Friend Class CurveFitConfigurationForm
                                 MaxEffEnteredMsg = MaxEffEnteredMsg & " Typical pump efficiencies are much larger than this. Do you want to continue?"
                                 ' DefaultButton2 makes No the default, so pressing Enter rejects a
                                 ' suspiciously small maximum.
-                                Response = [MsgBox](MaxEffEnteredMsg, MsgBoxStyle.YesNo Or MsgBoxStyle.Question Or MsgBoxStyle.DefaultButton2, RENVEVIAAppName)
+                                Response = [MsgBox](MaxEffEnteredMsg, MsgBoxStyle.YesNo Or MsgBoxStyle.Question Or MsgBoxStyle.DefaultButton2, AFTAppName)
                                 If Response = MsgBoxResult.Yes Then
                                     EfficiencyDataOK = True
                                 Else
@@ -517,7 +517,7 @@ Partial Friend Class CurveFitConfigurationForm
         With SourceForm.cFormJCTObj.SpecificJunctionType
             ColCurveFitConstants(2).CurveFitType = .HeatRateCurveFitType
 
-            LST_CurveFitType.SelectedIndex = LST_CurveFitType.RENVEVIAListGetIndex(.HeatRateCurveFitType)
+            LST_CurveFitType.SelectedIndex = LST_CurveFitType.AFTListGetIndex(.HeatRateCurveFitType)
             ' All five constants are cleared first, so a fit with fewer constants leaves no
             ' higher-order terms from earlier data.
             For I = 0 To 4

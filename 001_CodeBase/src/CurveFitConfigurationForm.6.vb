@@ -205,7 +205,7 @@ Partial Friend Class CurveFitConfigurationForm
             ColCurveFitConstants(PressureCol).CurveFitType = CType(.CurveFitType, curvefittypeEnums)
             ColCurveFitConstants(PowerCol).CurveFitType = CType(.EffCurveFitType, curvefittypeEnums)
 
-            LST_CurveFitType.SelectedIndex = LST_CurveFitType.RENVEVIAListGetIndex(.CurveFitType)
+            LST_CurveFitType.SelectedIndex = LST_CurveFitType.AFTListGetIndex(.CurveFitType)
 
             ' Slots 0 to 4 are zeroed first so that a fit with fewer constants leaves nothing
             ' behind from the previous configuration.

@@ -6,19 +6,19 @@ Partial Class CurveFitConfigurationForm
     Friend WithEvents PNL_SolidProps As System.Windows.Forms.Panel
     Friend WithEvents PNL_PumpConfigType As System.Windows.Forms.Panel
     Friend WithEvents PNL_CurveData As System.Windows.Forms.Panel
-    Public WithEvents CMB_ImpellerDiaUnits As RENVEVIAComboBox
-    Public WithEvents CMB_CurveOrder As RENVEVIAComboBox
-    Public WithEvents CMB_D50_Units As RENVEVIAComboBox
-    Public WithEvents CMB_PressEnthUnits As RENVEVIAComboBox
-    Public WithEvents CMB_RefEnthalpyUnits As RENVEVIAComboBox
-    Public WithEvents CMB_MaterialDensityUnits As RENVEVIAComboBox
-    Public WithEvents CMB_PressDensityUnits As RENVEVIAComboBox
-    Public WithEvents CMB_ImpellerDia As RENVEVIAComboBox
-    Public WithEvents CMB_RPM As RENVEVIAComboBox
-    Public WithEvents CMB_SolidDensityUnits As RENVEVIAComboBox
-    Public WithEvents CMB_SolidSpecificHeatUnits As RENVEVIAComboBox
-    Public WithEvents CMB_SolidConductivityUnits As RENVEVIAComboBox
-    Public WithEvents CMB_SolidTemperatureUnits As RENVEVIAComboBox
+    Public WithEvents CMB_ImpellerDiaUnits As AFTComboBox
+    Public WithEvents CMB_CurveOrder As AFTComboBox
+    Public WithEvents CMB_D50_Units As AFTComboBox
+    Public WithEvents CMB_PressEnthUnits As AFTComboBox
+    Public WithEvents CMB_RefEnthalpyUnits As AFTComboBox
+    Public WithEvents CMB_MaterialDensityUnits As AFTComboBox
+    Public WithEvents CMB_PressDensityUnits As AFTComboBox
+    Public WithEvents CMB_ImpellerDia As AFTComboBox
+    Public WithEvents CMB_RPM As AFTComboBox
+    Public WithEvents CMB_SolidDensityUnits As AFTComboBox
+    Public WithEvents CMB_SolidSpecificHeatUnits As AFTComboBox
+    Public WithEvents CMB_SolidConductivityUnits As AFTComboBox
+    Public WithEvents CMB_SolidTemperatureUnits As AFTComboBox
     Friend WithEvents PNL_OKCancelHelp As System.Windows.Forms.Panel
     Public WithEvents GRA_Curve_0 As C1.Win.C1Chart.C1Chart
     Friend WithEvents PNL_Graph_0_Controls As System.Windows.Forms.Panel

@@ -28,11 +28,11 @@ Partial Class DBManage_Material_Form
         Me.TAB_PipeThermophysicalProperties = New CodeBase.RENVEVIATabPage
         Me._FRM_TabFolder_2 = New System.Windows.Forms.Panel
         Me.FRM_Graph = New System.Windows.Forms.GroupBox
-        Me.CMB_GraphPropertyTypes = New CodeBase.RENVEVIAComboBox
+        Me.CMB_GraphPropertyTypes = New CodeBase.AFTComboBox
         Me.BTN_Graph = New System.Windows.Forms.Button
         Me.BTN_SpecifyPhysicalProperties = New System.Windows.Forms.Button
         Me.GRD_PhysicalProperties = New C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
-        Me.LST_Summary = New CodeBase.RENVEVIAListBox
+        Me.LST_Summary = New CodeBase.AFTListBox
         Me.BTN_Edit = New System.Windows.Forms.Button
         Me.BTN_Delete = New System.Windows.Forms.Button
         Me.BTN_New = New System.Windows.Forms.Button

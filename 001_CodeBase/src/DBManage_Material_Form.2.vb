@@ -125,7 +125,7 @@ Partial Friend Class DBManage_Material_Form
 
                 ' Geometry comes from the parent material, not from the type.
                 .Geometry = PipeMaterialList(MaterialIndex).Geometry
-                .CMB_Geometry.SelectedIndex = .CMB_Geometry.RENVEVIAListGetIndex(.Geometry)
+                .CMB_Geometry.SelectedIndex = .CMB_Geometry.AFTListGetIndex(.Geometry)
 
                 .TXT_InnerDiameter.Text = ToSTR(TreeFolder.ID)
                 ' If the stored unit is not in the list, it is added with a display string and
@@ -134,7 +134,7 @@ Partial Friend Class DBManage_Material_Form
                 TEST = Change_ComboBox_ListIndex(.CMB_InnerDiameterUnits, TreeFolder.IDUnits, False, False, False)
                 If TEST = False Then
                     UnitStr = GetCustomDisplayUnit(10, TreeFolder.IDUnits)
-                    .CMB_InnerDiameterUnits.RENVEVIAListAdd(UnitStr, TreeFolder.IDUnits, -1)
+                    .CMB_InnerDiameterUnits.AFTListAdd(UnitStr, TreeFolder.IDUnits, -1)
                     TEST = Change_ComboBox_ListIndex(.CMB_InnerDiameterUnits, TreeFolder.IDUnits, False, False, False)
                 End If
 
@@ -146,7 +146,7 @@ Partial Friend Class DBManage_Material_Form
                     TEST = Change_ComboBox_ListIndex(.CMB_NonCylinder1Units, TreeFolder.NonCylinder1Units, False, False, False)
                     If TEST = False Then
                         UnitStr = GetCustomDisplayUnit(10, TreeFolder.NonCylinder1Units)
-                        .CMB_NonCylinder1Units.RENVEVIAListAdd(UnitStr, TreeFolder.NonCylinder1Units, -1)
+                        .CMB_NonCylinder1Units.AFTListAdd(UnitStr, TreeFolder.NonCylinder1Units, -1)
                         TEST = Change_ComboBox_ListIndex(.CMB_NonCylinder1Units, TreeFolder.NonCylinder1Units, False, False, False)
                     End If
                 End If
@@ -156,7 +156,7 @@ Partial Friend Class DBManage_Material_Form
                     TEST = Change_ComboBox_ListIndex(.CMB_NonCylinder2Units, TreeFolder.NonCylinder2Units, False, False, False)
                     If TEST = False Then
                         UnitStr = GetCustomDisplayUnit(10, TreeFolder.NonCylinder2Units)
-                        .CMB_NonCylinder2Units.RENVEVIAListAdd(UnitStr, TreeFolder.NonCylinder2Units, -1)
+                        .CMB_NonCylinder2Units.AFTListAdd(UnitStr, TreeFolder.NonCylinder2Units, -1)
                         TEST = Change_ComboBox_ListIndex(.CMB_NonCylinder2Units, TreeFolder.NonCylinder2Units, False, False, False)
                     End If
                 End If
@@ -166,7 +166,7 @@ Partial Friend Class DBManage_Material_Form
                     TEST = Change_ComboBox_ListIndex(.CMB_WallThicknessUnits, TreeFolder.WallThicknessUnits, False, False, False)
                     If TEST = False Then
                         UnitStr = GetCustomDisplayUnit(10, TreeFolder.WallThicknessUnits)
-                        .CMB_WallThicknessUnits.RENVEVIAListAdd(UnitStr, TreeFolder.WallThicknessUnits, -1)
+                        .CMB_WallThicknessUnits.AFTListAdd(UnitStr, TreeFolder.WallThicknessUnits, -1)
                         TEST = Change_ComboBox_ListIndex(.CMB_WallThicknessUnits, TreeFolder.WallThicknessUnits, False, False, False)
                     End If
                 End If

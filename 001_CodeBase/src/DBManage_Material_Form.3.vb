@@ -76,7 +76,7 @@ Partial Friend Class DBManage_Material_Form
                 ValueChanged = Change_ComboBox_ListIndex(.CMB_InnerDiameterUnits, DataInfo.IDUnits, False, False, False)
                 If Not ValueChanged Then
                     StrTmp = GetCustomDisplayUnit(10, DataInfo.IDUnits)
-                    Call .CMB_InnerDiameterUnits.RENVEVIAListAdd(StrTmp, DataInfo.IDUnits, -1)
+                    Call .CMB_InnerDiameterUnits.AFTListAdd(StrTmp, DataInfo.IDUnits, -1)
                     ValueChanged = Change_ComboBox_ListIndex(.CMB_InnerDiameterUnits, DataInfo.IDUnits, False, False, False)
                 End If
             Else
@@ -91,7 +91,7 @@ Partial Friend Class DBManage_Material_Form
             End If
 
             'Friction Tab
-            .CMB_RoughnessType.SelectedIndex = .CMB_RoughnessType.RENVEVIAListGetIndex(DataInfo.FrictionModel(FrictionIndex))
+            .CMB_RoughnessType.SelectedIndex = .CMB_RoughnessType.AFTListGetIndex(DataInfo.FrictionModel(FrictionIndex))
             .TXT_Roughness.Text = ToSTR(DataInfo.FrictionValue(FrictionIndex))
             ' The whole roughness text is selected so typing replaces the value instead of
             ' appending to it.
@@ -103,7 +103,7 @@ Partial Friend Class DBManage_Material_Form
             ' custom entry so the saved units survive the edit.
             If UnitFound = 0 Then
                 StrTmp = GetCustomDisplayUnit(10, DataInfo.FrictionValueUnits(FrictionIndex))
-                Call .CMB_RoughnessUnits.RENVEVIAListAdd(StrTmp, DataInfo.FrictionValueUnits(FrictionIndex), -1)
+                Call .CMB_RoughnessUnits.AFTListAdd(StrTmp, DataInfo.FrictionValueUnits(FrictionIndex), -1)
                 UnitFound = Change_ComboBox_ListIndex(.CMB_RoughnessUnits, DataInfo.FrictionValueUnits(FrictionIndex), False, False, False)
             End If
         End With
@@ -120,7 +120,7 @@ Partial Friend Class DBManage_Material_Form
         With DBEdit
             HoldRoughnessValue = CSingle(.TXT_Roughness.Text, False, False)
             HoldRoughUnits = .CMB_RoughnessUnits.Text
-            HoldRoughnessType = .CMB_RoughnessType.RENVEVIAListSelectedValue
+            HoldRoughnessType = .CMB_RoughnessType.AFTListSelectedValue
             HoldDescription = Clean_String(.TXT_FrictionDescription.Text, Nothing)
         End With
 

@@ -42,7 +42,7 @@ Partial Friend Class DBManage_Material_Form
         ' whatever values were already set.
         If EXE_Mode Then On Error Resume Next
 
-        GraphNumber = CMB_GraphPropertyTypes.RENVEVIAListSelectedValue()
+        GraphNumber = CMB_GraphPropertyTypes.AFTListSelectedValue()
 
         Dim CurrentMaterialIndex As Integer = GetMaterialIndex()
 
@@ -219,11 +219,11 @@ Partial Friend Class DBManage_Material_Form
                         .TXT_Material.Text = ADBClass.MaterialName
                         .TXT_Size.Text = ADBClass.Name
                         .Geometry = ADBClass.MaterialGeometry
-                        .CMB_Geometry.SelectedIndex = .CMB_Geometry.RENVEVIAListGetIndex(.Geometry)
+                        .CMB_Geometry.SelectedIndex = .CMB_Geometry.AFTListGetIndex(.Geometry)
                     Case editEnum.editNewSize
                         .TXT_Material.Text = ADBClass.Name
                         .Geometry = ADBClass.Geometry
-                        .CMB_Geometry.SelectedIndex = .CMB_Geometry.RENVEVIAListGetIndex(.Geometry)
+                        .CMB_Geometry.SelectedIndex = .CMB_Geometry.AFTListGetIndex(.Geometry)
                 End Select
 
                 dlgresult = ADBForm.ShowDialog
@@ -294,7 +294,7 @@ Partial Friend Class DBManage_Material_Form
                 If addOK = False Then
                     'Current display unit type is not nec in the list, so add it
                     Dim currentDisplayUnits As String = GetCustomDisplayUnit(10, ADBClass.IDUnits)
-                    Call .CMB_InnerDiameterUnits.RENVEVIAListAdd(currentDisplayUnits, ADBClass.IDUnits, -1)
+                    Call .CMB_InnerDiameterUnits.AFTListAdd(currentDisplayUnits, ADBClass.IDUnits, -1)
                     addOK = .CMB_InnerDiameterUnits.Change_ComboBox_ListIndex(ADBClass.IDUnits, False, False, False)
                 End If
                 ' Wall thickness is filled in only when its units exist and can be selected.
@@ -380,7 +380,7 @@ Partial Friend Class DBManage_Material_Form
                 If addOK = False Then
                     'Current display unit type is not nec in the list, so add it
                     Dim currentDisplayUnits As String = GetCustomDisplayUnit(10, ADBClass.IDUnits)
-                    Call .CMB_InnerDiameterUnits.RENVEVIAListAdd(currentDisplayUnits, ADBClass.IDUnits, -1)
+                    Call .CMB_InnerDiameterUnits.AFTListAdd(currentDisplayUnits, ADBClass.IDUnits, -1)
                     addOK = .CMB_InnerDiameterUnits.Change_ComboBox_ListIndex(ADBClass.IDUnits, False, False, False)
                 End If
                 .TXT_InsulationDescription.Text = GetNewInsulationName(ADBClass)

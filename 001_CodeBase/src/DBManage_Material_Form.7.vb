@@ -19,13 +19,13 @@ Partial Friend Class DBManage_Material_Form
             ' graphing.
             For j = 0 To 4
                 If Mat.PhysicalPropertyIsPolynomial(j) Then
-                    .RENVEVIAListAdd(Pipe_Mod.GetPipeMaterialPropertyText(j, False), j)
+                    .AFTListAdd(Pipe_Mod.GetPipeMaterialPropertyText(j, False), j)
                 End If
             Next
             .BindEnd()
 
-            If .RENVEVIAList.Count > 0 Then
-                .RENVEVIAListSetSelectedItem(1, True)
+            If .AFTList.Count > 0 Then
+                .AFTListSetSelectedItem(1, True)
             End If
 
         End With
@@ -51,10 +51,10 @@ Partial Friend Class DBManage_Material_Form
                     ' place and later properties are appended with AddItem.
                     If FirstPhysicalProp Then
                         .TextMatrix(0, 0) = "Parameter"
-                        .TextMatrix(0, 1) = CommonStrings.ToUpperRENVEVIA(Pipe_Mod.GetPipeMaterialPropertyText(PropIndex, True))
+                        .TextMatrix(0, 1) = CommonStrings.ToUpperAFT(Pipe_Mod.GetPipeMaterialPropertyText(PropIndex, True))
                         FirstPhysicalProp = False
                     Else
-                        .AddItem("Parameter" & vbTab & CommonStrings.ToUpperRENVEVIA(Pipe_Mod.GetPipeMaterialPropertyText(PropIndex, True)))
+                        .AddItem("Parameter" & vbTab & CommonStrings.ToUpperAFT(Pipe_Mod.GetPipeMaterialPropertyText(PropIndex, True)))
                     End If
 
                     ' Shades the value cell of the property header row just written, which is

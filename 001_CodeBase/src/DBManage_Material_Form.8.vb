@@ -74,32 +74,32 @@ Partial Friend Class DBManage_Material_Form
         If TypeIndex > 0 Then 'an object is selected and located deepest in the tree
             TempObj = ComponentData.PipeMaterialList(MaterialIndex).Pipesize(SizeIndex).PipeType(TypeIndex)
             With TempObj
-                LST_Summary.RENVEVIAListAdd("Diameter= " & CommonStrings.ToSTR(.ID) & " " & .IDUnits, -1)
+                LST_Summary.AFTListAdd("Diameter= " & CommonStrings.ToSTR(.ID) & " " & .IDUnits, -1)
                 ' Only geometries beyond cylindrical add extra lines. This relies on cylindrical
                 ' being the lowest of the geometries listed below.
                 If .MaterialGeometry > GlobalDeclarations.PipeGeomEnum.pipeGeomCylindrical Then
-                    LST_Summary.RENVEVIAListAdd("Geometry= " & Pipe_Mod.GeometryText(.MaterialGeometry), -1)
+                    LST_Summary.AFTListAdd("Geometry= " & Pipe_Mod.GeometryText(.MaterialGeometry), -1)
                     Select Case .MaterialGeometry
                         Case GlobalDeclarations.PipeGeomEnum.pipeGeomAnnulus
-                            LST_Summary.RENVEVIAListAdd("Outer ID= " & CommonStrings.ToSTR(.NonCylinder1) & " " & .NonCylinder1Units, -1)
-                            LST_Summary.RENVEVIAListAdd("Inner ID= " & CommonStrings.ToSTR(.NonCylinder2) & " " & .NonCylinder2Units, -1)
+                            LST_Summary.AFTListAdd("Outer ID= " & CommonStrings.ToSTR(.NonCylinder1) & " " & .NonCylinder1Units, -1)
+                            LST_Summary.AFTListAdd("Inner ID= " & CommonStrings.ToSTR(.NonCylinder2) & " " & .NonCylinder2Units, -1)
                         Case GlobalDeclarations.PipeGeomEnum.pipeGeomRectangular
-                            LST_Summary.RENVEVIAListAdd("Duct Width= " & CommonStrings.ToSTR(.NonCylinder1) & " " & .NonCylinder1Units, -1)
-                            LST_Summary.RENVEVIAListAdd("Duct Height= " & CommonStrings.ToSTR(.NonCylinder2) & " " & .NonCylinder2Units, -1)
+                            LST_Summary.AFTListAdd("Duct Width= " & CommonStrings.ToSTR(.NonCylinder1) & " " & .NonCylinder1Units, -1)
+                            LST_Summary.AFTListAdd("Duct Height= " & CommonStrings.ToSTR(.NonCylinder2) & " " & .NonCylinder2Units, -1)
                         Case GlobalDeclarations.PipeGeomEnum.pipeGeomNonCylinder
-                            LST_Summary.RENVEVIAListAdd("Flow Area= " & CommonStrings.ToSTR(.NonCylinder1) & " " & .NonCylinder1Units, -1)
-                            LST_Summary.RENVEVIAListAdd("Wetter Perimeter= " & CommonStrings.ToSTR(.NonCylinder2) & " " & .NonCylinder2Units, -1)
+                            LST_Summary.AFTListAdd("Flow Area= " & CommonStrings.ToSTR(.NonCylinder1) & " " & .NonCylinder1Units, -1)
+                            LST_Summary.AFTListAdd("Wetter Perimeter= " & CommonStrings.ToSTR(.NonCylinder2) & " " & .NonCylinder2Units, -1)
                         Case GlobalDeclarations.PipeGeomEnum.pipeGeomHelical
-                            LST_Summary.RENVEVIAListAdd("Coil Diameter= " & CommonStrings.ToSTR(.NonCylinder1) & " " & .NonCylinder1Units, -1)
+                            LST_Summary.AFTListAdd("Coil Diameter= " & CommonStrings.ToSTR(.NonCylinder1) & " " & .NonCylinder1Units, -1)
                     End Select
                 End If
                 ' Wall thickness is listed only when it carries units.
                 If CommonStrings.UnitsExist(.WallThicknessUnits) = True Then
-                    LST_Summary.RENVEVIAListAdd("Wall Thickness= " & CommonStrings.ToSTR(.WallThickness) & " " & .WallThicknessUnits, -1)
+                    LST_Summary.AFTListAdd("Wall Thickness= " & CommonStrings.ToSTR(.WallThickness) & " " & .WallThicknessUnits, -1)
                 End If
-                LST_Summary.RENVEVIAListAdd("Material= " & .MaterialName, -1)
-                LST_Summary.RENVEVIAListAdd("Size=     " & .SizeName, -1)
-                LST_Summary.RENVEVIAListAdd("Type=     " & .Name, -1)
+                LST_Summary.AFTListAdd("Material= " & .MaterialName, -1)
+                LST_Summary.AFTListAdd("Size=     " & .SizeName, -1)
+                LST_Summary.AFTListAdd("Type=     " & .Name, -1)
             End With
 
             ' A type is the bottom level, so New stays disabled here in every branch.
@@ -128,8 +128,8 @@ Partial Friend Class DBManage_Material_Form
                     ObjectDescription = "Geometry= " & Pipe_Mod.GeometryText(.MaterialGeometry)
                 End If
                 ObjectDescription = "Material= " & .MaterialName
-                LST_Summary.RENVEVIAListAdd("Size=     " & .Name, -1)
-                LST_Summary.RENVEVIAListAdd("All Types", -1)
+                LST_Summary.AFTListAdd("Size=     " & .Name, -1)
+                LST_Summary.AFTListAdd("All Types", -1)
             End With
             BTN_New.Enabled = True
             If ComponentData.DatabaseObj(TempObj.MSTSourceDBIndex).DBSourceType = 2 Then
@@ -153,8 +153,8 @@ Partial Friend Class DBManage_Material_Form
                     ObjectDescription = "Geometry= " & Pipe_Mod.GeometryText(.Geometry)
                 End If
                 ObjectDescription = "Material= " & .Name
-                LST_Summary.RENVEVIAListAdd("All Sizes", -1)
-                LST_Summary.RENVEVIAListAdd("All Types", -1)
+                LST_Summary.AFTListAdd("All Sizes", -1)
+                LST_Summary.AFTListAdd("All Types", -1)
             End With
             BTN_New.Enabled = True
             If ComponentData.DatabaseObj(TempObj.MSTSourceDBIndex).DBSourceType = 2 Then
@@ -178,8 +178,8 @@ Partial Friend Class DBManage_Material_Form
             BTN_Delete.Text = "&Delete Material..."
         Else
             ObjectDescription = "All Materials"
-            LST_Summary.RENVEVIAListAdd("All Sizes", -1)
-            LST_Summary.RENVEVIAListAdd("All Types", -1)
+            LST_Summary.AFTListAdd("All Sizes", -1)
+            LST_Summary.AFTListAdd("All Types", -1)
             BTN_New.Enabled = True
             BTN_Edit.Enabled = False
             BTN_Delete.Enabled = False
@@ -201,7 +201,7 @@ Partial Friend Class DBManage_Material_Form
 
         ' TempObj is Object, so these members resolve at run time on whichever of type, size or
         ' material was picked, and each of them must expose the data set counts and arrays.
-        LST_Summary.RENVEVIAListAdd("Number of Friction Data Sets= " & CommonStrings.ToSTR(TempObj.NumFrictionDataSets), -1)
+        LST_Summary.AFTListAdd("Number of Friction Data Sets= " & CommonStrings.ToSTR(TempObj.NumFrictionDataSets), -1)
 
         With TempObj
             ' The data set arrays are 1-based, and a count of zero leaves the list empty.
@@ -260,7 +260,7 @@ Partial Friend Class DBManage_Material_Form
         LVW_FrictionDataSets.AutoResizeColumns(ColumnHeaderAutoResizeStyle.HeaderSize)
 
 
-        LST_Summary.RENVEVIAListAdd("Number of Insulation Data Sets= " & CommonStrings.ToSTR(TempObj.NumInsulationDataSets), -1)
+        LST_Summary.AFTListAdd("Number of Insulation Data Sets= " & CommonStrings.ToSTR(TempObj.NumInsulationDataSets), -1)
 
         With TempObj
             For j = 1 To .NumInsulationDataSets

@@ -2,7 +2,7 @@ Partial Class DBManage_Material_Form
     Inherits System.Windows.Forms.Form
 
     Public WithEvents TAB_Specs As RENVEVIATab
-    Public WithEvents LST_Summary As RENVEVIAListBox
+    Public WithEvents LST_Summary As AFTListBox
     Public WithEvents BTN_Edit As System.Windows.Forms.Button
     Public WithEvents BTN_Delete As System.Windows.Forms.Button
     Public WithEvents BTN_New As System.Windows.Forms.Button

@@ -31,7 +31,7 @@ Partial Friend Class DBManage_Material_Form
     Public WithEvents LVW_InsulationDataSets As System.Windows.Forms.ListView
     Public WithEvents _FRM_TabFolder_1 As System.Windows.Forms.Panel
     Public WithEvents TAB_InsulationDataSets As RENVEVIATabPage
-    Public WithEvents CMB_GraphPropertyTypes As RENVEVIAComboBox
+    Public WithEvents CMB_GraphPropertyTypes As AFTComboBox
     Public WithEvents BTN_Graph As System.Windows.Forms.Button
     Public WithEvents FRM_Graph As System.Windows.Forms.GroupBox
     Public WithEvents BTN_SpecifyPhysicalProperties As System.Windows.Forms.Button

@@ -25,7 +25,7 @@ Partial Class DBSelect_Form
 	Public WithEvents BTN_Select As System.Windows.Forms.Button
 	Public WithEvents BTN_Cancel As System.Windows.Forms.Button
 	Public WithEvents BTN_Help As System.Windows.Forms.Button
-    Public WithEvents LST_Databases As RENVEVIAListBox
+    Public WithEvents LST_Databases As AFTListBox
 	Public WithEvents LBL_Information As System.Windows.Forms.Label
 	Public WithEvents LBL_Filename As System.Windows.Forms.Label
 	Public WithEvents LBL_Heading As System.Windows.Forms.Label
@@ -40,7 +40,7 @@ Partial Class DBSelect_Form
         Me.BTN_Select = New System.Windows.Forms.Button()
         Me.BTN_Cancel = New System.Windows.Forms.Button()
         Me.BTN_Help = New System.Windows.Forms.Button()
-        Me.LST_Databases = New CodeBase.RENVEVIAListBox()
+        Me.LST_Databases = New CodeBase.AFTListBox()
         Me.LBL_Information = New System.Windows.Forms.Label()
         Me.LBL_Filename = New System.Windows.Forms.Label()
         Me.LBL_Heading = New System.Windows.Forms.Label()

@@ -83,7 +83,7 @@ Friend Class DBSelect_Form
                 DBLibFile(NumDBs) = LocalDBLibFile(Index)
                 DBIsPipeMaterial(NumDBs) = LocalDBIsPipeMaterial(Index)
                 With LST_Databases
-                    .RENVEVIAListAdd(DBDescription(NumDBs), NumDBs)
+                    .AFTListAdd(DBDescription(NumDBs), NumDBs)
                 End With
             End If
         Next
@@ -124,7 +124,7 @@ Friend Class DBSelect_Form
         DialogResult = System.Windows.Forms.DialogResult.OK
         With LST_Databases
             ' The selected item's value is the 1-based array index given when the list was filled.
-            SelectedDBFilename = DBFilename(LST_Databases.RENVEVIAListSelectedValue)
+            SelectedDBFilename = DBFilename(LST_Databases.AFTListSelectedValue)
         End With
     End Sub
 
@@ -181,7 +181,7 @@ Friend Class DBSelect_Form
         If EXE_Mode = True Then On Error Resume Next
         With LST_Databases
             If LST_Databases.SelectedIndex >= 0 Then
-                LBL_Filename.Text = "Filename: " & TrimFileName(DBFilename(LST_Databases.RENVEVIAListSelectedValue), 80)
+                LBL_Filename.Text = "Filename: " & TrimFileName(DBFilename(LST_Databases.AFTListSelectedValue), 80)
             End If
         End With
         ' Load clears the selection, so Select stays disabled until the user picks an entry.
@@ -229,7 +229,7 @@ Friend Class DBSelect_Form
         With LST_Databases
             .BindStart()
             For Index = 1 To NumDBs
-                .RENVEVIAListAdd(DBDescription(Index), Index)
+                .AFTListAdd(DBDescription(Index), Index)
             Next
             .BindEnd()
         End With

@@ -16,7 +16,7 @@ Partial Class DataAddForm
     'Required by the Windows Form Designer
     Private components As System.ComponentModel.IContainer
     Public ToolTip1 As System.Windows.Forms.ToolTip
-    Public WithEvents CMB_DataBase As RENVEVIAComboBox
+    Public WithEvents CMB_DataBase As AFTComboBox
     Public WithEvents TXT_Name As System.Windows.Forms.TextBox
     Public WithEvents LBL_JctName As System.Windows.Forms.Label
     Public WithEvents LBL_NameHeader As System.Windows.Forms.Label
@@ -25,7 +25,7 @@ Partial Class DataAddForm
     Public WithEvents LBL_JctType As System.Windows.Forms.Label
     Public WithEvents LBL_TypeHeader As System.Windows.Forms.Label
     Public WithEvents FRM_Reference As System.Windows.Forms.GroupBox
-    Public WithEvents LST_ExistingComponents As RENVEVIAListBox
+    Public WithEvents LST_ExistingComponents As AFTListBox
     Public WithEvents BTN_Help As System.Windows.Forms.Button
     Public WithEvents BTN_Cancel As System.Windows.Forms.Button
     Public WithEvents BTN_OK As System.Windows.Forms.Button
@@ -39,7 +39,7 @@ Partial Class DataAddForm
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container
         Me.ToolTip1 = New System.Windows.Forms.ToolTip(components)
-        Me.CMB_DataBase = New RENVEVIAComboBox
+        Me.CMB_DataBase = New AFTComboBox
         Me.TXT_Name = New System.Windows.Forms.TextBox
         Me.FRM_Reference = New System.Windows.Forms.GroupBox
         Me.LBL_JctName = New System.Windows.Forms.Label
@@ -48,7 +48,7 @@ Partial Class DataAddForm
         Me.LBL_NumberHeader = New System.Windows.Forms.Label
         Me.LBL_JctType = New System.Windows.Forms.Label
         Me.LBL_TypeHeader = New System.Windows.Forms.Label
-        Me.LST_ExistingComponents = New RENVEVIAListBox
+        Me.LST_ExistingComponents = New AFTListBox
         Me.BTN_Help = New System.Windows.Forms.Button
         Me.BTN_Cancel = New System.Windows.Forms.Button
         Me.BTN_OK = New System.Windows.Forms.Button

@@ -58,7 +58,7 @@ Friend Class DataAddForm
         ' A name of only spaces counts as empty.
         If Len(Trim(Me.TXT_Name.Text)) = 0 Then
             Ret = "Name not entered."
-            MsgBox(Ret, MsgBoxStyle.Information + MsgBoxStyle.OkOnly, RENVEVIAAppName)
+            MsgBox(Ret, MsgBoxStyle.Information + MsgBoxStyle.OkOnly, AFTAppName)
             Me.TXT_Name.Focus()
             Exit Sub
         Else
@@ -67,7 +67,7 @@ Friend Class DataAddForm
             ' An index above zero means the cleaned name already exists, so nothing is added.
             If CUSTOM.GetCustomCompIndex(CleanName) > 0 Then
                 Ret = "That custom name is already in use. Please choose another name."
-                MsgBox(Ret, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, RENVEVIAAppName)
+                MsgBox(Ret, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, AFTAppName)
                 Exit Sub
             End If
         End If
@@ -85,7 +85,7 @@ Friend Class DataAddForm
     End Sub
 
     Private Function CurrentDBIndex() As Integer
-        CurrentDBIndex = Me.CMB_DataBase.RENVEVIAListSelectedValue()
+        CurrentDBIndex = Me.CMB_DataBase.AFTListSelectedValue()
     End Function
 
     Private Sub ChangeDescriptiveText()
@@ -170,6 +170,6 @@ Friend Class DataAddForm
 
     Private Sub LST_ExistingComponents_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles LST_ExistingComponents.SelectedIndexChanged
         ' Copies a listed entry's name into the box as a starting point.
-        Me.TXT_Name.Text = Me.LST_ExistingComponents.RENVEVIAListSelectedNameText()
+        Me.TXT_Name.Text = Me.LST_ExistingComponents.AFTListSelectedNameText()
     End Sub
 End Class

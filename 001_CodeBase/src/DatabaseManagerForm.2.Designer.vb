@@ -41,7 +41,7 @@ Partial Class DatabaseManagerForm
         Me.BTN_Content = New System.Windows.Forms.Button
         Me.BTN_UserDefaults = New System.Windows.Forms.Button
         Me.BTN_SetDefaults = New System.Windows.Forms.Button
-        Me.LST_ConnectedDB = New RENVEVIACheckedListBox
+        Me.LST_ConnectedDB = New AFTCheckedListBox
         Me.TAB_CostDatabaseInfo = New C1.Win.C1Command.C1DockingTabPage
         Me.CHK_ScaleTableFlags_PumpPower = New System.Windows.Forms.CheckBox
         Me.CHK_ScaleTableFlags_ControlValveCv = New System.Windows.Forms.CheckBox
@@ -51,7 +51,7 @@ Partial Class DatabaseManagerForm
         Me.LBL_ScaleTableFlags = New System.Windows.Forms.Label
         Me.GRD_GlobalMultipliers = New C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
         Me.LBL_Comment = New System.Windows.Forms.Label
-        Me.LST_CostDatabases = New RENVEVIAListBox
+        Me.LST_CostDatabases = New AFTListBox
         Me.TAB_Associations = New C1.Win.C1Command.C1DockingTabPage
         Me.TAB_EditDatabase = New C1.Win.C1Command.C1DockingTabPage
         Me.BTN_TransferItems_Move = New System.Windows.Forms.Button
@@ -60,9 +60,9 @@ Partial Class DatabaseManagerForm
         Me.BTN_SelSource_All = New System.Windows.Forms.Button
         Me.BTN_SelSource_None = New System.Windows.Forms.Button
         Me.BTN_SelSource_Invert = New System.Windows.Forms.Button
-        Me.CMB_SourceSection = New RENVEVIAComboBox
+        Me.CMB_SourceSection = New AFTComboBox
         Me.BTN_SelectSourceDB = New System.Windows.Forms.Button
-        Me.LST_SourceDBItems = New RENVEVIACheckedListBox
+        Me.LST_SourceDBItems = New AFTCheckedListBox
         Me.OPT_SourceDBType_Other = New System.Windows.Forms.RadioButton
         Me.OPT_SourceDBType_LocalUDB = New System.Windows.Forms.RadioButton
         Me.OPT_SourceDBType_CurrentModel = New System.Windows.Forms.RadioButton
@@ -78,9 +78,9 @@ Partial Class DatabaseManagerForm
         Me.BTN_SelTarget_None = New System.Windows.Forms.Button
         Me.BTN_DeleteTargetItem = New System.Windows.Forms.Button
         Me.BTN_SelTarget_Invert = New System.Windows.Forms.Button
-        Me.CMB_TargetSection = New RENVEVIAComboBox
+        Me.CMB_TargetSection = New AFTComboBox
         Me.BTN_DeleteSection = New System.Windows.Forms.Button
-        Me.LST_TargetDBItems = New RENVEVIACheckedListBox
+        Me.LST_TargetDBItems = New AFTCheckedListBox
         Me.BTN_DeleteDB = New System.Windows.Forms.Button
         Me.BTN_AddNewDB = New System.Windows.Forms.Button
         Me.BTN_SelectTargetDB = New System.Windows.Forms.Button

@@ -65,7 +65,7 @@ Partial Friend Class DatabaseManagerForm
 
     'Make sure that the selected database exists.
     If Not (FileExists(FileName)) Then
-      MsgBox("The file you requested does not exist. Cost databases are created using the Cost Database Manager.", MsgBoxStyle.Exclamation, RENVEVIAAppName)
+      MsgBox("The file you requested does not exist. Cost databases are created using the Cost Database Manager.", MsgBoxStyle.Exclamation, AFTAppName)
       Exit Sub
     End If
 
@@ -80,9 +80,9 @@ Partial Friend Class DatabaseManagerForm
     For Index = 1 To NumCostDBs
       ' Paths are compared upper-cased, so the same file typed with different case counts as a
       ' duplicate.
-      If ToUpperRENVEVIA(Me.CostDBFilename(Index)) = ToUpperRENVEVIA(FileName) Then
+      If ToUpperAFT(Me.CostDBFilename(Index)) = ToUpperAFT(FileName) Then
         DBLine = "This cost database is already listed as available."
-        MsgBox(DBLine, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+        MsgBox(DBLine, MsgBoxStyle.Exclamation, AFTAppName)
         Exit Sub
       End If
     Next Index
@@ -91,7 +91,7 @@ Partial Friend Class DatabaseManagerForm
     DBName = GetDBName(FileName, IsMEANSDB)
     If GetDBIndex(DBName) > 0 Then
       DBLine = "This cost database is already listed as available."
-      MsgBox(DBLine, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+      MsgBox(DBLine, MsgBoxStyle.Exclamation, AFTAppName)
       Exit Sub
     End If
 
@@ -126,7 +126,7 @@ Partial Friend Class DatabaseManagerForm
     End If
     If Not (Found) Then
       DBLine = "This is not a valid cost database."
-      MsgBox(DBLine, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+      MsgBox(DBLine, MsgBoxStyle.Exclamation, AFTAppName)
       Exit Sub
     End If
 
@@ -162,7 +162,7 @@ Partial Friend Class DatabaseManagerForm
     ' above passed.
     If Not (TestCostDB.IsValidDBFile(False)) Then
       DBLine = "This is not a valid cost database. It does not contain any database sections."
-      MsgBox(DBLine, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+      MsgBox(DBLine, MsgBoxStyle.Exclamation, AFTAppName)
       TestCostDB = Nothing
       Exit Sub
     End If
@@ -196,7 +196,7 @@ Partial Friend Class DatabaseManagerForm
 
         DBLine = "The parent engineering database exists but is not listed as available."
         DBLine = DBLine & vbCrLf & "Do you want to add it also?"
-        Ans = MsgBox(DBLine, MsgBoxStyle.Question + MsgBoxStyle.YesNo, RENVEVIAAppName)
+        Ans = MsgBox(DBLine, MsgBoxStyle.Question + MsgBoxStyle.YesNo, AFTAppName)
 
         'If the No button is pressed
         If Ans = MsgBoxResult.No Then
@@ -239,7 +239,7 @@ Partial Friend Class DatabaseManagerForm
         DBLine = DBLine & vbCrLf & "Filename: " & EngFileName
         DBLine = DBLine & vbCrLf & "Description: " & EngDBDesc
         DBLine = DBLine & vbCrLf & "Please select the engineering database associated with this cost database."
-        MsgBox(DBLine, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+        MsgBox(DBLine, MsgBoxStyle.Exclamation, AFTAppName)
 
         With NewDBForm
           'Load the dialog form and show it
@@ -373,15 +373,15 @@ Partial Friend Class DatabaseManagerForm
 
     'Make sure that the selected database exists.
     If Not (FileExists(FileName)) Then
-      MsgBox("The file you requested does not exist.", MsgBoxStyle.Exclamation, RENVEVIAAppName)
+      MsgBox("The file you requested does not exist.", MsgBoxStyle.Exclamation, AFTAppName)
       Exit Sub
     End If
 
     'Make sure that the selected database is not already listed as an energy cost database.
     For Index = 1 To NumEnergyCostDBs
-      If ToUpperRENVEVIA(EnergyDBFilename(Index)) = ToUpperRENVEVIA(FileName) Then
+      If ToUpperAFT(EnergyDBFilename(Index)) = ToUpperAFT(FileName) Then
         DBLine = "This energy cost database is already listed as available."
-        MsgBox(DBLine, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+        MsgBox(DBLine, MsgBoxStyle.Exclamation, AFTAppName)
         Exit Sub
       End If
     Next Index
@@ -390,7 +390,7 @@ Partial Friend Class DatabaseManagerForm
     DBName = GetDBName(FileName, False)
     If GetDBIndex(DBName) > 0 Then
       DBLine = "This energy cost database is already listed as available."
-      MsgBox(DBLine, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+      MsgBox(DBLine, MsgBoxStyle.Exclamation, AFTAppName)
       Exit Sub
     End If
 
@@ -405,7 +405,7 @@ Partial Friend Class DatabaseManagerForm
     TestEnergyCostDB.ParseDBInfo(EngConnectString, FileName)
     If Not (TestEnergyCostDB.IsValidDBFile(False)) Then
       DBLine = "This is not a valid energy cost database. It does not contain any database sections."
-      MsgBox(DBLine, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+      MsgBox(DBLine, MsgBoxStyle.Exclamation, AFTAppName)
       TestEnergyCostDB = Nothing
       Exit Sub
     End If
@@ -468,15 +468,15 @@ Partial Friend Class DatabaseManagerForm
 
     'Make sure that the selected database exists.
     If Not (FileExists(FileName)) Then
-      MsgBox("The file you requested does not exist.", MsgBoxStyle.Exclamation, RENVEVIAAppName)
+      MsgBox("The file you requested does not exist.", MsgBoxStyle.Exclamation, AFTAppName)
       Exit Sub
     End If
 
     'Make sure that the selected database is not already listed as an engineering database.
     For Index = 1 To NumEngDBs
-      If ToUpperRENVEVIA(EngDBFilename(Index)) = ToUpperRENVEVIA(FileName) Then
+      If ToUpperAFT(EngDBFilename(Index)) = ToUpperAFT(FileName) Then
         DBLine = "This engineering database is already listed as available."
-        MsgBox(DBLine, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+        MsgBox(DBLine, MsgBoxStyle.Exclamation, AFTAppName)
         Exit Sub
       End If
     Next Index
@@ -485,7 +485,7 @@ Partial Friend Class DatabaseManagerForm
     DBName = GetDBName(FileName, False)
     If GetDBIndex(DBName) > 0 Then
       DBLine = "This engineering database is already listed as available."
-      MsgBox(DBLine, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+      MsgBox(DBLine, MsgBoxStyle.Exclamation, AFTAppName)
       Exit Sub
     End If
 
@@ -499,7 +499,7 @@ Partial Friend Class DatabaseManagerForm
     TestEngDB.ParseDBInfo(EngConnectString, FileName)
     If Not (TestEngDB.IsValidDBFile(False)) Then
       DBLine = "This is not a valid engineering database. It does not contain any database sections."
-      MsgBox(DBLine, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+      MsgBox(DBLine, MsgBoxStyle.Exclamation, AFTAppName)
       TestEngDB = Nothing
       Exit Sub
     End If

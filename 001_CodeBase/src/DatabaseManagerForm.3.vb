@@ -23,7 +23,7 @@ Partial Friend Class DatabaseManagerForm
 
 		' If user does not have a database node selected get out
 		If TVW_AvailableDB.SelectedNode Is Nothing Then
-			MsgBox("No database selected.", MsgBoxStyle.Information + MsgBoxStyle.OKOnly, RENVEVIAAppName)
+			MsgBox("No database selected.", MsgBoxStyle.Information + MsgBoxStyle.OKOnly, AFTAppName)
 			Exit Sub
 		End If
 
@@ -33,7 +33,7 @@ Partial Friend Class DatabaseManagerForm
 		'check whether this is the internal Kbase database
 		If TempDescription = "Kbase Cost Information" Then
 			MsgText = "You cannot remove the internal Kbase cost database."
-			MsgBox(MsgText, MsgBoxStyle.Exclamation + MsgBoxStyle.OKOnly, RENVEVIAAppName)
+			MsgBox(MsgText, MsgBoxStyle.Exclamation + MsgBoxStyle.OKOnly, AFTAppName)
 			Exit Sub
 		End If
 
@@ -73,30 +73,30 @@ Partial Friend Class DatabaseManagerForm
 		If EngDBIndex > 0 Then
 			If EngDBSourceType(EngDBIndex) = CDatabaseObject.dbsourcetypeEnum.dbsourcetypeNetwork Then
 				MsgText = "You cannot remove an external database listed in the network shared Database.lib file."
-				MsgBox(MsgText, MsgBoxStyle.Exclamation + MsgBoxStyle.OKOnly, RENVEVIAAppName)
+				MsgBox(MsgText, MsgBoxStyle.Exclamation + MsgBoxStyle.OKOnly, AFTAppName)
 				Exit Sub
 			ElseIf EngDBSourceType(EngDBIndex) = CDatabaseObject.dbsourcetypeEnum.dbsourcetypeInternal Or EngDBSourceType(EngDBIndex) = CDatabaseObject.dbsourcetypeEnum.dbsourcetypeLocalUser Then
 				MsgText = "You cannot remove an internal database."
-				MsgBox(MsgText, MsgBoxStyle.Exclamation + MsgBoxStyle.OKOnly, RENVEVIAAppName)
+				MsgBox(MsgText, MsgBoxStyle.Exclamation + MsgBoxStyle.OKOnly, AFTAppName)
 				Exit Sub
 			End If
 		ElseIf CostDBIndex > 0 Then
 			If CostDBSourceType(CostDBIndex) = CDatabaseObject.dbsourcetypeEnum.dbsourcetypeNetwork Then
 				MsgText = "You cannot remove an external database listed in the network shared Database.lib file."
-				MsgBox(MsgText, MsgBoxStyle.Exclamation + MsgBoxStyle.OKOnly, RENVEVIAAppName)
+				MsgBox(MsgText, MsgBoxStyle.Exclamation + MsgBoxStyle.OKOnly, AFTAppName)
 				Exit Sub
 			End If
 		ElseIf EnergyDBIndex > 0 Then
 			If EnergyDBSourceType(EnergyDBIndex) = CDatabaseObject.dbsourcetypeEnum.dbsourcetypeNetwork Then
 				MsgText = "You cannot remove an external database listed in the network shared Database.lib file."
-				MsgBox(MsgText, MsgBoxStyle.Exclamation + MsgBoxStyle.OKOnly, RENVEVIAAppName)
+				MsgBox(MsgText, MsgBoxStyle.Exclamation + MsgBoxStyle.OKOnly, AFTAppName)
 				Exit Sub
 			End If
 		End If
 
 		'show message to make sure the user wants to do this
 		MsgText = "Are you sure you want to remove the following database?" + vbNewLine + vbNewLine + TempDescription
-		iMsgReturn = MsgBox(MsgText, MsgBoxStyle.Question + MsgBoxStyle.YesNo, RENVEVIAAppName)
+		iMsgReturn = MsgBox(MsgText, MsgBoxStyle.Question + MsgBoxStyle.YesNo, AFTAppName)
 		If iMsgReturn = MsgBoxResult.No Then Exit Sub
 
 		With TVW_AvailableDB
@@ -199,10 +199,10 @@ Partial Friend Class DatabaseManagerForm
 
 
 		With LST_CostDatabases
-			lNumListItems = .RENVEVIAList.Count
+			lNumListItems = .AFTList.Count
 			For i = 0 To lNumListItems - 1
-				If LST_CostDatabases.RENVEVIAList(i).Value = DBIndex Then
-					.RENVEVIAList.RemoveAt(i)
+				If LST_CostDatabases.AFTList(i).Value = DBIndex Then
+					.AFTList.RemoveAt(i)
 					Exit For
 				End If
 			Next i
@@ -374,7 +374,7 @@ Partial Friend Class DatabaseManagerForm
 					Next iTemp
 
 					' Add the child to the cost database list.
-					Call LST_CostDatabases.RENVEVIAListAdd(COMPDATA.DatabaseObj(COMPDATA.NumDatabases).Description, COMPDATA.NumDatabases)
+					Call LST_CostDatabases.AFTListAdd(COMPDATA.DatabaseObj(COMPDATA.NumDatabases).Description, COMPDATA.NumDatabases)
 
 				Case CDatabaseObject.dbcategoryEnum.dbcategoryEnergy
 					' Add a energy-type node to the tree view.
@@ -507,7 +507,7 @@ Partial Friend Class DatabaseManagerForm
 			ElseIf OutOfRange Then
 				ErrString = "Value must be greater than zero."
 			End If
-			MsgBox(ErrString, MsgBoxStyle.Exclamation + MsgBoxStyle.OKOnly, RENVEVIAAppName)
+			MsgBox(ErrString, MsgBoxStyle.Exclamation + MsgBoxStyle.OKOnly, AFTAppName)
 			' Cancelling keeps the editor open on the invalid text.
 			eventArgs.Cancel = True
 		End If
@@ -533,7 +533,7 @@ Partial Friend Class DatabaseManagerForm
 		Call EnableCostDBInfoFields(True)
 
 		' Get the ID of the newly selected Cost DB.
-		ActiveCostDBIndex = LST_CostDatabases.RENVEVIAListSelectedValue()
+		ActiveCostDBIndex = LST_CostDatabases.AFTListSelectedValue()
 		Call LoadUserCostMultipliers(ActiveCostDBIndex)
 
 		With COMPDATA.DatabaseObj(ActiveCostDBIndex)

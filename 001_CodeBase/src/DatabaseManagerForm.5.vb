@@ -58,7 +58,7 @@ Partial Friend Class DatabaseManagerForm
 			' Node tags hold the 1-based DatabaseObj index as a string, written with ToSTR when
 			' the tree is built.
 			DBIndex = CInteger(DBKey, False)
-			FieldRef = LST_ConnectedDB.RENVEVIAListSelectedValue
+			FieldRef = LST_ConnectedDB.AFTListSelectedValue
 			If LST_ConnectedDB.GetItemChecked(LST_ConnectedDB.SelectedIndex) Then
 				lResult = DatabaseObj(DBIndex).SetTempField(FieldRef, CDatabaseObject.dbFieldStatusEnum.dbFieldConnected)
 				lConnect = 1
@@ -203,7 +203,7 @@ Partial Friend Class DatabaseManagerForm
 						nd1.Tag = ToSTR(Index)
 						.InitTempFields()
 						
-						LST_CostDatabases.RENVEVIAListAdd(.Description, Index)
+						LST_CostDatabases.AFTListAdd(.Description, Index)
 						
 					End If
 				End With
@@ -474,16 +474,16 @@ Partial Friend Class DatabaseManagerForm
 		
 		' Only a saved, named model can be a source. If the user declines, or the project is still
 		' "UNTITLED" after the save dialog, the choice goes back to the external option.
-		If Not ModelSavedFlag Or ToUpperRENVEVIA(ProjectName) = "UNTITLED" Then
+		If Not ModelSavedFlag Or ToUpperAFT(ProjectName) = "UNTITLED" Then
 			PromptString = "The current model has changes that have not been saved."
 			PromptString = PromptString & " Only saved model sections can be added. Do you want to save your model now?"
-			ResponseNum = MsgBox(PromptString, MsgBoxStyle.YesNo Or MsgBoxStyle.Question, RENVEVIAAppName)
+			ResponseNum = MsgBox(PromptString, MsgBoxStyle.YesNo Or MsgBoxStyle.Question, AFTAppName)
 			
 			If ResponseNum = MsgBoxResult.Yes Then
 				SaveProjectDialog(filecloseflag)
 			End If
 
-			If ResponseNum = MsgBoxResult.No Or ToUpperRENVEVIA(ProjectName) = "UNTITLED" Then
+			If ResponseNum = MsgBoxResult.No Or ToUpperAFT(ProjectName) = "UNTITLED" Then
 				OPT_SourceDBType_AvailableExt.Checked = True
 				Exit Sub
 			End If
@@ -597,7 +597,7 @@ Partial Friend Class DatabaseManagerForm
             descrip = TVW_ConnectedDB.SelectedNode.Text
         End If
         If descrip = "" Then
-            MsgBox("No database selected.", MsgBoxStyle.Information, RENVEVIAAppName)
+            MsgBox("No database selected.", MsgBoxStyle.Information, AFTAppName)
             Exit Sub
         End If
         Cursor.Current = Cursors.WaitCursor
@@ -653,12 +653,12 @@ Partial Friend Class DatabaseManagerForm
         Dim DBSectionNum As Integer
 
         TargetFileName = LBL_TargetDBFileName.Text
-        DBSectionNum = CMB_SourceSection.RENVEVIAListSelectedValue
+        DBSectionNum = CMB_SourceSection.AFTListSelectedValue
 
         ' Source and target are compared by file name without regard to case, and items are never
         ' transferred into the same file.
-        If CommonStrings.ToUpperRENVEVIA(LBL_SourceDBFileName.Text) = ToUpperRENVEVIA(LBL_TargetDBFileName.Text) Then
-            MsgBox("The source and target databases are the same.", MsgBoxStyle.Exclamation, RENVEVIAAppName)
+        If CommonStrings.ToUpperAFT(LBL_SourceDBFileName.Text) = ToUpperAFT(LBL_TargetDBFileName.Text) Then
+            MsgBox("The source and target databases are the same.", MsgBoxStyle.Exclamation, AFTAppName)
         Else
             ChangeDBSectionItems(dbmChangeMode.dbmCopyItems, TargetFileName, DBSectionNum)
             CheckAddEnable()
@@ -674,10 +674,10 @@ Partial Friend Class DatabaseManagerForm
         Dim Index As Integer
 
         TargetFileName = LBL_TargetDBFileName.Text
-        DBSectionNum = CMB_SourceSection.RENVEVIAListSelectedValue
+        DBSectionNum = CMB_SourceSection.AFTListSelectedValue
 
-        If ToUpperRENVEVIA(LBL_SourceDBFileName.Text) = ToUpperRENVEVIA(LBL_TargetDBFileName.Text) Then
-            MsgBox("The source and target databases are the same.", MsgBoxStyle.Exclamation, RENVEVIAAppName)
+        If ToUpperAFT(LBL_SourceDBFileName.Text) = ToUpperAFT(LBL_TargetDBFileName.Text) Then
+            MsgBox("The source and target databases are the same.", MsgBoxStyle.Exclamation, AFTAppName)
         Else
             ' Items are copied to the target before they are erased from the source.
             ChangeDBSectionItems(dbmChangeMode.dbmCopyItems, TargetFileName, DBSectionNum)
@@ -689,10 +689,10 @@ Partial Friend Class DatabaseManagerForm
             End With
             CMB_SourceSection.SelectedIndex = -1
             SwitchFlag = False
-            Index = CMB_SourceSection.RENVEVIAListGetIndex(DBSectionNum)
+            Index = CMB_SourceSection.AFTListGetIndex(DBSectionNum)
             If Index >= 0 Then
                 CMB_SourceSection.SelectedIndex = Index
-            ElseIf CMB_SourceSection.RENVEVIAList.Count > 0 Then 
+            ElseIf CMB_SourceSection.AFTList.Count > 0 Then 
                 CMB_SourceSection.SelectedIndex = 0
             Else
                 'repopulate source section items list

@@ -4,7 +4,7 @@ Partial Class DatabaseManagerForm
     Public WithEvents CHK_ScaleTableFlags_PumpPower As System.Windows.Forms.CheckBox
     Public WithEvents CHK_ScaleTableFlags_ControlValveCv As System.Windows.Forms.CheckBox
     Public WithEvents BTN_UserCostUnity As System.Windows.Forms.Button
-    Public WithEvents LST_CostDatabases As CodeBase.RENVEVIAListBox
+    Public WithEvents LST_CostDatabases As CodeBase.AFTListBox
     Public WithEvents GRD_GlobalMultipliers As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
     Public WithEvents LBL_Comment As System.Windows.Forms.Label
     Public WithEvents LBL_ScaleTableFlags As System.Windows.Forms.Label
@@ -18,9 +18,9 @@ Partial Class DatabaseManagerForm
     Public WithEvents BTN_SelTarget_None As System.Windows.Forms.Button
     Public WithEvents BTN_DeleteTargetItem As System.Windows.Forms.Button
     Public WithEvents BTN_SelTarget_Invert As System.Windows.Forms.Button
-    Public WithEvents CMB_TargetSection As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_TargetSection As CodeBase.AFTComboBox
     Public WithEvents BTN_DeleteSection As System.Windows.Forms.Button
-    Public WithEvents LST_TargetDBItems As CodeBase.RENVEVIACheckedListBox
+    Public WithEvents LST_TargetDBItems As CodeBase.AFTCheckedListBox
     Public WithEvents BTN_DeleteDB As System.Windows.Forms.Button
     Public WithEvents BTN_AddNewDB As System.Windows.Forms.Button
     Public WithEvents BTN_SelectTargetDB As System.Windows.Forms.Button
@@ -35,9 +35,9 @@ Partial Class DatabaseManagerForm
     Public WithEvents BTN_SelSource_All As System.Windows.Forms.Button
     Public WithEvents BTN_SelSource_None As System.Windows.Forms.Button
     Public WithEvents BTN_SelSource_Invert As System.Windows.Forms.Button
-    Public WithEvents CMB_SourceSection As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_SourceSection As CodeBase.AFTComboBox
     Public WithEvents BTN_SelectSourceDB As System.Windows.Forms.Button
-    Public WithEvents LST_SourceDBItems As CodeBase.RENVEVIACheckedListBox
+    Public WithEvents LST_SourceDBItems As CodeBase.AFTCheckedListBox
     Public WithEvents OPT_SourceDBType_Other As System.Windows.Forms.RadioButton
     Public WithEvents OPT_SourceDBType_LocalUDB As System.Windows.Forms.RadioButton
     Public WithEvents OPT_SourceDBType_CurrentModel As System.Windows.Forms.RadioButton

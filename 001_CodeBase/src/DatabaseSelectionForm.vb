@@ -70,7 +70,7 @@ Friend Class DatabaseSelectionForm
                 With LST_Databases
                     ' The value stored is the packed index, which is what DBFilename is read with
                     ' later.
-                    .RENVEVIAListAdd(DBDescription(NumDBs), NumDBs)
+                    .AFTListAdd(DBDescription(NumDBs), NumDBs)
                 End With
             End If
         Next ItemNum
@@ -103,7 +103,7 @@ Friend Class DatabaseSelectionForm
         With LST_Databases
             ' The list is sorted, so the item's stored value is used as the array index rather
             ' than its position.
-            Me.SelectedDBFilename = DBFilename(LST_Databases.RENVEVIAListSelectedValue)
+            Me.SelectedDBFilename = DBFilename(LST_Databases.AFTListSelectedValue)
         End With
     End Sub
     Private Sub DatabaseSelectionForm_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
@@ -146,7 +146,7 @@ Friend Class DatabaseSelectionForm
             If LST_Databases.SelectedIndex >= 0 Then
                 ' The stored value is used because positions in the sorted list differ from array
                 ' indices. The name is trimmed to 80 characters.
-                LBL_Filename.Text = "Filename: " & TrimFileName(DBFilename(LST_Databases.RENVEVIAListSelectedValue), 80)
+                LBL_Filename.Text = "Filename: " & TrimFileName(DBFilename(LST_Databases.AFTListSelectedValue), 80)
             End If
         End With
         BTN_Select.Enabled = LST_Databases.SelectedIndex >= 0
@@ -201,7 +201,7 @@ Friend Class DatabaseSelectionForm
         With LST_Databases
             .BindStart()
             For ItemNum = 1 To NumDBs
-                .RENVEVIAListAdd(DBDescription(ItemNum), ItemNum)
+                .AFTListAdd(DBDescription(ItemNum), ItemNum)
             Next ItemNum
             .BindEnd()
         End With

@@ -22,16 +22,16 @@ Partial Class DiameterForm
 	Public WithEvents BTN_OK As System.Windows.Forms.Button
 	Public WithEvents BTN_Cancel As System.Windows.Forms.Button
 	Public WithEvents BTN_Help As System.Windows.Forms.Button
-	Public WithEvents CMB_InnerDiameterUnits As RENVEVIAComboBox
+	Public WithEvents CMB_InnerDiameterUnits As AFTComboBox
 	Public WithEvents TXT_InnerDiameter As System.Windows.Forms.TextBox
-	Public WithEvents CMB_Geometry As RENVEVIAComboBox
-	Public WithEvents CMB_Type As RENVEVIAComboBox
-	Public WithEvents CMB_Size As RENVEVIAComboBox
+	Public WithEvents CMB_Geometry As AFTComboBox
+	Public WithEvents CMB_Type As AFTComboBox
+	Public WithEvents CMB_Size As AFTComboBox
 	Public WithEvents TXT_NonCylinder2 As System.Windows.Forms.TextBox
-	Public WithEvents CMB_NonCylinder2Units As RENVEVIAComboBox
+	Public WithEvents CMB_NonCylinder2Units As AFTComboBox
 	Public WithEvents TXT_NonCylinder1 As System.Windows.Forms.TextBox
-	Public WithEvents CMB_NonCylinder1Units As RENVEVIAComboBox
-	Public WithEvents CMB_Material As RENVEVIAComboBox
+	Public WithEvents CMB_NonCylinder1Units As AFTComboBox
+	Public WithEvents CMB_Material As AFTComboBox
 	Public WithEvents LBL_Flange As System.Windows.Forms.Label
 	Public WithEvents LBL_InnerDiameter As System.Windows.Forms.Label
 	Public WithEvents LBL_Geometry As System.Windows.Forms.Label
@@ -48,16 +48,16 @@ Partial Class DiameterForm
 		Me.BTN_OK = New System.Windows.Forms.Button
 		Me.BTN_Cancel = New System.Windows.Forms.Button
 		Me.BTN_Help = New System.Windows.Forms.Button
-		Me.CMB_InnerDiameterUnits = New CodeBase.RENVEVIAComboBox
+		Me.CMB_InnerDiameterUnits = New CodeBase.AFTComboBox
 		Me.TXT_InnerDiameter = New System.Windows.Forms.TextBox
-		Me.CMB_Geometry = New CodeBase.RENVEVIAComboBox
-		Me.CMB_Type = New CodeBase.RENVEVIAComboBox
-		Me.CMB_Size = New CodeBase.RENVEVIAComboBox
+		Me.CMB_Geometry = New CodeBase.AFTComboBox
+		Me.CMB_Type = New CodeBase.AFTComboBox
+		Me.CMB_Size = New CodeBase.AFTComboBox
 		Me.TXT_NonCylinder2 = New System.Windows.Forms.TextBox
-		Me.CMB_NonCylinder2Units = New CodeBase.RENVEVIAComboBox
+		Me.CMB_NonCylinder2Units = New CodeBase.AFTComboBox
 		Me.TXT_NonCylinder1 = New System.Windows.Forms.TextBox
-		Me.CMB_NonCylinder1Units = New CodeBase.RENVEVIAComboBox
-		Me.CMB_Material = New CodeBase.RENVEVIAComboBox
+		Me.CMB_NonCylinder1Units = New CodeBase.AFTComboBox
+		Me.CMB_Material = New CodeBase.AFTComboBox
 		Me.LBL_Flange = New System.Windows.Forms.Label
 		Me.LBL_InnerDiameter = New System.Windows.Forms.Label
 		Me.LBL_Geometry = New System.Windows.Forms.Label

@@ -17,7 +17,7 @@ Friend Class DiameterForm
     Private Sub CMB_InnerDiameterUnits_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CMB_InnerDiameterUnits.SelectedIndexChanged
         Dim oldunits, newunits As String
         Dim newval, oldval As Single
-        Dim ctl As RENVEVIAComboBox
+        Dim ctl As AFTComboBox
 
         ' Errors are swallowed only when EXE_Mode is true.
         If EXE_Mode Then On Error Resume Next
@@ -112,9 +112,9 @@ Friend Class DiameterForm
             'Update the geometry listbox, to reflect the newly selected pipe material.
             With CMB_Geometry
                 .BindStart()
-                .RENVEVIAListAdd(GeometryText(PipeMaterialList(matIndex).Geometry), PipeMaterialList(matIndex).Geometry)
+                .AFTListAdd(GeometryText(PipeMaterialList(matIndex).Geometry), PipeMaterialList(matIndex).Geometry)
                 .BindEnd()
-                .SelectedItem = CMB_Geometry.RENVEVIAList.Item(0)
+                .SelectedItem = CMB_Geometry.AFTList.Item(0)
             End With
         End If
 
@@ -138,13 +138,13 @@ Friend Class DiameterForm
             ' listIndex acts only as a failure flag. It is set to -1 when there are no sizes or no
             ' types.
             listIndex = 0 'initialize
-            If CMB_Size.RENVEVIAList.Count > 0 Then
-                CMB_Size.SelectedItem = CMB_Size.RENVEVIAList.Item(0)
+            If CMB_Size.AFTList.Count > 0 Then
+                CMB_Size.SelectedItem = CMB_Size.AFTList.Item(0)
             Else
                 listIndex = -1
             End If
 
-            If CMB_Type.RENVEVIAList.Count > 0 Then
+            If CMB_Type.AFTList.Count > 0 Then
                 ' Called directly so the diameter fields are filled for the type already in the
                 ' list.
                 Call CMB_Type_SelectedIndexChanged(CMB_Type, New System.EventArgs())
@@ -155,7 +155,7 @@ Friend Class DiameterForm
             If listIndex = -1 Then
                 System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
                 Message = "Could not find pipe material in user database:" & vbCrLf & ""
-                MsgBox(Message, MsgBoxStyle.Information + MsgBoxStyle.OkOnly, RENVEVIAAppName)
+                MsgBox(Message, MsgBoxStyle.Information + MsgBoxStyle.OkOnly, AFTAppName)
             End If
         End If
 
@@ -176,7 +176,7 @@ Friend Class DiameterForm
                 ' Size values are 1-based indices, so they match PipeSize(sizeindex) in
                 ' Load_User_PipeTypes. A material with no sizes gives an empty list.
                 For sizeindex = 1 To .NumSizes
-                    CMB_Size.RENVEVIAListAdd(.PipeSize(sizeindex).Name, sizeindex)
+                    CMB_Size.AFTListAdd(.PipeSize(sizeindex).Name, sizeindex)
                 Next
             End With
         End If
@@ -322,12 +322,12 @@ Friend Class DiameterForm
             If .SelectedItem Is Nothing And CMB_Material.Text = "Steel - ANSI" Then
                 index = Find_ComboBox_ListIndex(CMB_Type, "STD", True, False)
                 If index >= 0 Then
-                    .SelectedItem = .RENVEVIAList.Item(index)
+                    .SelectedItem = .AFTList.Item(index)
                 End If
             End If
 
-            If .SelectedItem Is Nothing And .RENVEVIAList.Count > 0 Then
-                .SelectedItem = .RENVEVIAList.Item(0)
+            If .SelectedItem Is Nothing And .AFTList.Count > 0 Then
+                .SelectedItem = .AFTList.Item(0)
             End If
         End With
 
@@ -366,7 +366,7 @@ Friend Class DiameterForm
             ' with value -1 and then selected.
             ok = Change_ComboBox_ListIndex(CMB_InnerDiameterUnits, temptype.IDUnits, False, False, False)
             If Not ok Then
-                CMB_InnerDiameterUnits.RENVEVIAListAdd(temptype.IDUnits, -1)
+                CMB_InnerDiameterUnits.AFTListAdd(temptype.IDUnits, -1)
                 ok = Change_ComboBox_ListIndex(CMB_InnerDiameterUnits, temptype.IDUnits, False, False, False)
                 ' Sets the stored value again after the units were selected, in case the units
                 ' handler rewrote the text.
@@ -383,7 +383,7 @@ Friend Class DiameterForm
                     Call Load_Diameter_Units(CMB_NonCylinder1Units)
                     ok = Change_ComboBox_ListIndex(CMB_NonCylinder1Units, temptype.NonCylinder1Units, False, False, False)
                     If Not ok Then
-                        CMB_NonCylinder1Units.RENVEVIAListAdd(temptype.NonCylinder1Units, -1)
+                        CMB_NonCylinder1Units.AFTListAdd(temptype.NonCylinder1Units, -1)
                         ok = Change_ComboBox_ListIndex(CMB_NonCylinder1Units, temptype.NonCylinder1Units, False, False, False)
                         TXT_NonCylinder1.Text = ToSTR(temptype.NonCylinder1)
                     End If
@@ -392,7 +392,7 @@ Friend Class DiameterForm
                     Call Load_Diameter_Units(CMB_NonCylinder2Units)
                     ok = Change_ComboBox_ListIndex(CMB_NonCylinder2Units, temptype.NonCylinder2Units, False, False, False)
                     If Not ok Then
-                        CMB_NonCylinder2Units.RENVEVIAListAdd(temptype.NonCylinder2Units, -1)
+                        CMB_NonCylinder2Units.AFTListAdd(temptype.NonCylinder2Units, -1)
                         ok = Change_ComboBox_ListIndex(CMB_NonCylinder2Units, temptype.NonCylinder2Units, False, False, False)
                         TXT_NonCylinder2.Text = ToSTR(temptype.NonCylinder2)
                     End If
@@ -405,7 +405,7 @@ Friend Class DiameterForm
                     Call Load_Area_Units(CMB_NonCylinder1Units)
                     ok = Change_ComboBox_ListIndex(CMB_NonCylinder1Units, temptype.NonCylinder1Units, False, False, False)
                     If Not ok Then
-                        CMB_NonCylinder1Units.RENVEVIAListAdd(temptype.NonCylinder1Units, -1)
+                        CMB_NonCylinder1Units.AFTListAdd(temptype.NonCylinder1Units, -1)
                         ok = Change_ComboBox_ListIndex(CMB_NonCylinder1Units, temptype.NonCylinder1Units, False, False, False)
                         TXT_NonCylinder1.Text = ToSTR(temptype.NonCylinder1)
                     End If
@@ -414,7 +414,7 @@ Friend Class DiameterForm
                     Call Load_Diameter_Units(CMB_NonCylinder2Units)
                     ok = Change_ComboBox_ListIndex(CMB_NonCylinder2Units, temptype.NonCylinder2Units, False, False, False)
                     If Not ok Then
-                        CMB_NonCylinder2Units.RENVEVIAListAdd(temptype.NonCylinder2Units, -1)
+                        CMB_NonCylinder2Units.AFTListAdd(temptype.NonCylinder2Units, -1)
                         ok = Change_ComboBox_ListIndex(CMB_NonCylinder2Units, temptype.NonCylinder2Units, False, False, False)
                         TXT_NonCylinder2.Text = ToSTR(temptype.NonCylinder2)
                     End If
@@ -426,7 +426,7 @@ Friend Class DiameterForm
                     Call Load_Diameter_Units(CMB_NonCylinder1Units)
                     ok = Change_ComboBox_ListIndex(CMB_NonCylinder1Units, temptype.NonCylinder1Units, False, False, False)
                     If Not ok Then
-                        CMB_NonCylinder1Units.RENVEVIAListAdd(temptype.NonCylinder1Units, -1)
+                        CMB_NonCylinder1Units.AFTListAdd(temptype.NonCylinder1Units, -1)
                         ok = Change_ComboBox_ListIndex(CMB_NonCylinder1Units, temptype.NonCylinder1Units, False, False, False)
                         TXT_NonCylinder1.Text = ToSTR(temptype.NonCylinder1)
                     End If
@@ -481,7 +481,7 @@ Friend Class DiameterForm
                     ' hydraulic diameter.
                     If den >= num Then
                         message = "Outer Pipe inner diameter must be greater than the Inner Pipe outer diameter."
-                        MsgBox(message, 48 + MsgBoxStyle.OkOnly, RENVEVIAAppName)
+                        MsgBox(message, 48 + MsgBoxStyle.OkOnly, AFTAppName)
                         Exit Sub
                     End If
 
@@ -545,7 +545,7 @@ Friend Class DiameterForm
             If imaterial > 0 And isize > 0 Then
                 With PipeMaterialList.Item(imaterial).PipeSize(isize)
                     For itype = 1 To .NumTypes
-                        CMB_Type.RENVEVIAListAdd(.PipeType(itype).Name, itype)
+                        CMB_Type.AFTListAdd(.PipeType(itype).Name, itype)
                     Next
                 End With
             End If
@@ -553,9 +553,9 @@ Friend Class DiameterForm
 
             'Test whether a value is returned in the type combobox list.
             'If nothing, put up message.
-            If CMB_Type.RENVEVIAList.Count = 0 Then
+            If CMB_Type.AFTList.Count = 0 Then
                 message = "Could not find specified custom pipe material size and type in user data file."
-                MsgBox(message, MsgBoxStyle.Information + MsgBoxStyle.OkOnly, RENVEVIAAppName)
+                MsgBox(message, MsgBoxStyle.Information + MsgBoxStyle.OkOnly, AFTAppName)
             End If
         End If
     End Sub

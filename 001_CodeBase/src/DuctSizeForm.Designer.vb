@@ -33,8 +33,8 @@ Partial Class DuctSizeForm
         Me.BTN_Help = New System.Windows.Forms.Button()
         Me.BTN_Cancel = New System.Windows.Forms.Button()
         Me.BTN_OK = New System.Windows.Forms.Button()
-        Me.CMB_Schedule = New RENVEVIA.RENVEVIAComboBox()
-        Me.CMB_Units = New RENVEVIA.RENVEVIAComboBox()
+        Me.CMB_Schedule = New RENVEVIA.AFTComboBox()
+        Me.CMB_Units = New RENVEVIA.AFTComboBox()
         Me.FRM_Height = New System.Windows.Forms.GroupBox()
         Me.TXT_IncrHeight = New System.Windows.Forms.TextBox()
         Me.TXT_MinHeight = New System.Windows.Forms.TextBox()
@@ -279,8 +279,8 @@ Partial Class DuctSizeForm
     Friend WithEvents BTN_Help As System.Windows.Forms.Button
     Friend WithEvents BTN_Cancel As System.Windows.Forms.Button
     Friend WithEvents BTN_OK As System.Windows.Forms.Button
-    Friend WithEvents CMB_Schedule As RENVEVIA.RENVEVIAComboBox
-    Friend WithEvents CMB_Units As RENVEVIA.RENVEVIAComboBox
+    Friend WithEvents CMB_Schedule As RENVEVIA.AFTComboBox
+    Friend WithEvents CMB_Units As RENVEVIA.AFTComboBox
     Friend WithEvents FRM_Height As System.Windows.Forms.GroupBox
     Friend WithEvents TXT_IncrHeight As System.Windows.Forms.TextBox
     Friend WithEvents TXT_MinHeight As System.Windows.Forms.TextBox

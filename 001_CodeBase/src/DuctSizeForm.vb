@@ -96,7 +96,7 @@ Friend Class DuctSizeForm
     ' The message comes only from the cross-field rules above; errors found by
     ' CheckParameterMagnitude leave it empty.
     If Len(strMsg) > 0 Then
-      Call MsgBox(strMsg, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+      Call MsgBox(strMsg, MsgBoxStyle.Exclamation, AFTAppName)
     End If
     Return Not blnError
   End Function

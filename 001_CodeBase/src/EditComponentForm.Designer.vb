@@ -21,7 +21,7 @@ Partial Class EditComponentForm
 	Public WithEvents BTN_ExpandTree As System.Windows.Forms.Button
 	Public WithEvents BTN_CollapseTree As System.Windows.Forms.Button
 	Public WithEvents BTN_ExpandNode As System.Windows.Forms.Button
-	Public WithEvents CMB_DataBase As RENVEVIAComboBox
+	Public WithEvents CMB_DataBase As AFTComboBox
     Public WithEvents BTN_EditData As System.Windows.Forms.Button
     Public WithEvents BTN_ChangeName As System.Windows.Forms.Button
     Public WithEvents BTN_DeleteSelected As System.Windows.Forms.Button
@@ -49,7 +49,7 @@ Partial Class EditComponentForm
         Me.IMG_Junction = New System.Windows.Forms.PictureBox
         Me.LBL_Components = New System.Windows.Forms.Label
         Me.TVW_JunctionTypes = New System.Windows.Forms.TreeView
-        Me.CMB_DataBase = New RENVEVIAComboBox
+        Me.CMB_DataBase = New AFTComboBox
         CType(Me.IMG_Junction, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
         '

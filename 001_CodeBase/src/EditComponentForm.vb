@@ -146,7 +146,7 @@ Friend Class EditComponentForm
 
         If (TVW_JunctionTypes.SelectedNode Is Nothing) Then
             TmpText = "First select a component to rename."
-            MsgBox(TmpText, MsgBoxStyle.ApplicationModal + MsgBoxStyle.Information + MsgBoxStyle.OKOnly, RENVEVIAAppName)
+            MsgBox(TmpText, MsgBoxStyle.ApplicationModal + MsgBoxStyle.Information + MsgBoxStyle.OKOnly, AFTAppName)
             Exit Sub
         End If
 
@@ -248,7 +248,7 @@ Friend Class EditComponentForm
 
         If (TVW_JunctionTypes.SelectedNode Is Nothing) Then
             TmpText = "First select a component to delete."
-            MsgBox(TmpText, MsgBoxStyle.ApplicationModal + MsgBoxStyle.Information + MsgBoxStyle.OKOnly, RENVEVIAAppName)
+            MsgBox(TmpText, MsgBoxStyle.ApplicationModal + MsgBoxStyle.Information + MsgBoxStyle.OKOnly, AFTAppName)
             Exit Sub
         End If
 
@@ -269,7 +269,7 @@ Friend Class EditComponentForm
         TmpText = TmpText & vbCrLf & vbCrLf & TVW_JunctionTypes.SelectedNode.Text
 
         ' DefaultButton2 makes No the default, so pressing Enter does not delete.
-        Index = MsgBox(TmpText, MsgBoxStyle.YesNo + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2, RENVEVIAAppName)
+        Index = MsgBox(TmpText, MsgBoxStyle.YesNo + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2, AFTAppName)
 
         If Index = MsgBoxResult.No Then Exit Sub
         DBIndex = CurrentDBIndex()
@@ -348,7 +348,7 @@ Friend Class EditComponentForm
 
             If .IsJctDefined(True, False) = False Then
                 TmpText = "The junction cannot be updated because it is lacking required data."
-                MsgBox(TmpText, MsgBoxStyle.ApplicationModal + MsgBoxStyle.Information + MsgBoxStyle.OKOnly, RENVEVIAAppName)
+                MsgBox(TmpText, MsgBoxStyle.ApplicationModal + MsgBoxStyle.Information + MsgBoxStyle.OKOnly, AFTAppName)
 
 
                 DestroyJctObject(0, False, ErrNum, True)
@@ -359,7 +359,7 @@ Friend Class EditComponentForm
             If JctObj(0).CustomName = "None" Then
             Else
                 TmpText = "The junction data has been changed. Would you like to update the database file?"
-                Index = MsgBox(TmpText, MsgBoxStyle.ApplicationModal + MsgBoxStyle.Question + MsgBoxStyle.YesNo, RENVEVIAAppName)
+                Index = MsgBox(TmpText, MsgBoxStyle.ApplicationModal + MsgBoxStyle.Question + MsgBoxStyle.YesNo, AFTAppName)
 
                 If Index = MsgBoxResult.No Then
 
@@ -407,7 +407,7 @@ Friend Class EditComponentForm
                     System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
 
                     TmpText = "Do you want to update the junctions in the current scenario with the new data?"
-                    Index = MsgBox(TmpText, MsgBoxStyle.ApplicationModal + MsgBoxStyle.Question + MsgBoxStyle.YesNo, RENVEVIAAppName)
+                    Index = MsgBox(TmpText, MsgBoxStyle.ApplicationModal + MsgBoxStyle.Question + MsgBoxStyle.YesNo, AFTAppName)
 
                     If (Index = MsgBoxResult.Yes) Then
 
@@ -554,7 +554,7 @@ Friend Class EditComponentForm
 
         ' Selecting the first database is what raises SelectedIndexChanged, which fills the tree
         ' through LoadJunctionTree.
-        CMB_DataBase.SelectedItem = CMB_DataBase.RENVEVIAList.Item(0)
+        CMB_DataBase.SelectedItem = CMB_DataBase.AFTList.Item(0)
 
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
 

@@ -7,7 +7,7 @@ Partial Friend Class ElbowForm
     Implements JUNCTION.iSpecWinOptimization
 
     Public WithEvents LBL_1K As System.Windows.Forms.Label
-    Public WithEvents CMB_AltLossSelections As RENVEVIAComboBox
+    Public WithEvents CMB_AltLossSelections As AFTComboBox
     Public WithEvents OPT_Type_3K As System.Windows.Forms.RadioButton
     Public WithEvents LBL_AlternateLoss As System.Windows.Forms.Label
     Public WithEvents TXT_Loss3 As System.Windows.Forms.TextBox
@@ -25,18 +25,18 @@ Partial Friend Class ElbowForm
     Public WithEvents BTN_DAAll As System.Windows.Forms.Button
     Public WithEvents BTN_DANone As System.Windows.Forms.Button
     Public WithEvents BTN_DAManager As System.Windows.Forms.Button
-    Public WithEvents LST_DesignAlerts As RENVEVIACheckedListBox
+    Public WithEvents LST_DesignAlerts As AFTCheckedListBox
 
     ''' <summary>
     ''' These properties let the shared JUNCTION code reach this form's controls through
     ''' iCommonJunctionForm and iSpecWinOptimization.
     ''' </summary>
-    ReadOnly Property cCMB_CustomList() As RENVEVIAComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_CustomList
+    ReadOnly Property cCMB_CustomList() As AFTComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_CustomList
         Get
             cCMB_CustomList = CMB_CustomList
         End Get
     End Property
-    ReadOnly Property cCMB_Name() As RENVEVIAComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_Name
+    ReadOnly Property cCMB_Name() As AFTComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_Name
         Get
             cCMB_Name = CMB_Name
         End Get
@@ -92,24 +92,24 @@ Partial Friend Class ElbowForm
             cCHK_ElevationSame = CHK_ElevationSame
         End Get
     End Property
-    ReadOnly Property cCMB_ElevationUnits() As RENVEVIAComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_ElevationUnits
+    ReadOnly Property cCMB_ElevationUnits() As AFTComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_ElevationUnits
         Get
             cCMB_ElevationUnits = CMB_ElevationUnits
         End Get
     End Property
-    ReadOnly Property cCMB_IconSize() As RENVEVIAComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_IconSize
+    ReadOnly Property cCMB_IconSize() As AFTComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_IconSize
         Get
             cCMB_IconSize = CMB_IconSize
         End Get
     End Property
 
-    ReadOnly Property cCMB_InitialPressureUnits() As RENVEVIAComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_InitialPressureUnits
+    ReadOnly Property cCMB_InitialPressureUnits() As AFTComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_InitialPressureUnits
         Get
             cCMB_InitialPressureUnits = CMB_InitialPressureUnits
         End Get
     End Property
 
-    ReadOnly Property cCMB_InitialTemperatureUnits() As RENVEVIAComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_InitialTemperatureUnits
+    ReadOnly Property cCMB_InitialTemperatureUnits() As AFTComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_InitialTemperatureUnits
         Get
             cCMB_InitialTemperatureUnits = CMB_InitialTemperatureUnits
         End Get
@@ -229,7 +229,7 @@ Partial Friend Class ElbowForm
         End Get
     End Property
 
-    ReadOnly Property cCMB_BaseAreaType() As RENVEVIAComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_BaseAreaType
+    ReadOnly Property cCMB_BaseAreaType() As AFTComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_BaseAreaType
         Get
             cCMB_BaseAreaType = CMB_BaseAreaType
         End Get
@@ -239,7 +239,7 @@ Partial Friend Class ElbowForm
             cTXT_UserBaseArea = TXT_UserBaseArea
         End Get
     End Property
-    ReadOnly Property cCMB_UserBaseAreaUnits() As RENVEVIAComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_UserBaseAreaUnits
+    ReadOnly Property cCMB_UserBaseAreaUnits() As AFTComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_UserBaseAreaUnits
         Get
             cCMB_UserBaseAreaUnits = CMB_UserBaseAreaUnits
         End Get
@@ -288,11 +288,11 @@ Partial Friend Class ElbowForm
         End Get
     End Property
 
-    Public Property cCMB_MultiplierDiameterUnits() As RENVEVIAComboBox Implements JUNCTION.iSpecWinOptimization.cCMB_MultiplierDiameterUnits
+    Public Property cCMB_MultiplierDiameterUnits() As AFTComboBox Implements JUNCTION.iSpecWinOptimization.cCMB_MultiplierDiameterUnits
         Get
             cCMB_MultiplierDiameterUnits = CMB_MultiplierDiameterUnits
         End Get
-        Set(ByVal Value As RENVEVIAComboBox)
+        Set(ByVal Value As AFTComboBox)
             ' Same as the label setters: the WithEvents field is swapped, and the control already
             ' on the form is not removed.
             CMB_MultiplierDiameterUnits = Value
@@ -396,7 +396,7 @@ Partial Friend Class ElbowForm
             TAB_Curve.Visible = False
         End If
         ' Sets one tab stop at 50 in the costs list.
-        GridLastRow = CommonControls.SetTabStopsInRENVEVIAListBox(LST_CostsInfo, New Integer() {50})
+        GridLastRow = CommonControls.SetTabStopsInAFTListBox(LST_CostsInfo, New Integer() {50})
 
         TAB_Specs.SelectedIndex = 0
 
@@ -441,7 +441,7 @@ Partial Friend Class ElbowForm
     ''' </summary>
     Private Sub TransferOptimizationData()
         On Error GoTo ErrHandler
-        Dim Constraint As RENVEVIAListItem
+        Dim Constraint As AFTListItem
 
         With FormJctObj.JElbow
             If IsAutomatedSizingUsedAny Then

@@ -32,7 +32,7 @@ Partial Friend Class ElbowForm
 				TXT_UserBaseArea.Text = ""
 				
 			Else
-				Select Case CMB_BaseAreaType.RENVEVIAListSelectedValue()
+				Select Case CMB_BaseAreaType.AFTListSelectedValue()
 					
 					' Types 0, 1, 4 and 5 take no user base area, so any earlier value and unit
 					' are cleared before the inputs are disabled.
@@ -117,7 +117,7 @@ Partial Friend Class ElbowForm
 	
 	Private Sub LST_Undefined_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles LST_Undefined.SelectedIndexChanged
 		With LST_Undefined
-			If .RENVEVIAList.Count > 0 Then
+			If .AFTList.Count > 0 Then
 				'Deselect item - no information is obtained from highlighting.
 				.SelectedIndex = -1
 			End If
@@ -182,7 +182,7 @@ Partial Friend Class ElbowForm
 		Exit Sub
 		
 TXT_Error: 
-		MsgBox(msg, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+		MsgBox(msg, MsgBoxStyle.Exclamation, AFTAppName)
 		
 		' Only a negative angle is corrected, by dropping its sign, so "-30" becomes "30". An
 		' angle above the type's limit is left for the user to change.
@@ -225,7 +225,7 @@ TXT_Error:
 					' if the bend selected is a standard or mitered bend.
 					MSG = "Standard bend losses cannot be modified. To enter a"
 					MSG = MSG & " custom loss coefficient select the Custom type bend."
-					MsgBox(MSG, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+					MsgBox(MSG, MsgBoxStyle.Exclamation, AFTAppName)
 					
 					'Turns off key
 					KeyCode = 0
@@ -242,7 +242,7 @@ TXT_Error:
 					' if the bend selected is a standard bend.
 					MSG = "3-K bend losses cannot be modified. To enter"
 					MSG = MSG & " custom loss coefficients select the User Defined 3-K type."
-					MsgBox(MSG, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+					MsgBox(MSG, MsgBoxStyle.Exclamation, AFTAppName)
 					
 					'Turns off key
 					KeyCode = 0
@@ -257,7 +257,7 @@ TXT_Error:
 					' if the bend selected is a standard bend.
 					MSG = "Equivalent Length bend losses cannot be modified. To enter"
 					MSG = MSG & " custom loss coefficients select the User Defined type."
-					MsgBox(MSG, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+					MsgBox(MSG, MsgBoxStyle.Exclamation, AFTAppName)
 					
 					'Turns off key
 					KeyCode = 0
@@ -288,7 +288,7 @@ TXT_Error:
 				' if the bend selected is a standard or mitered bend.
 				MSG = "Standard bend losses cannot be modified. To enter a"
 				MSG = MSG & " custom loss coefficient select the Custom type bend."
-				MsgBox(MSG, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+				MsgBox(MSG, MsgBoxStyle.Exclamation, AFTAppName)
 				
 				'Turns off key
 				KeyAscii = 0
@@ -296,7 +296,7 @@ TXT_Error:
 			Case 3
 				
 			Case 4
-				If CMB_AltLossSelections.RENVEVIAListSelectedValue = 16 Then
+				If CMB_AltLossSelections.AFTListSelectedValue = 16 Then
 					'These loss coefficients are ok to be editable.
 				Else
 					'Can't modify this input field in the 3-K type.
@@ -304,7 +304,7 @@ TXT_Error:
 					' if the bend selected is a standard bend.
 					MSG = "3-K bend losses cannot be modified. To enter"
 					MSG = MSG & " custom loss coefficients select the User Defined 3-K type."
-					MsgBox(MSG, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+					MsgBox(MSG, MsgBoxStyle.Exclamation, AFTAppName)
 					
 					'Turns off key
 					KeyAscii = 0
@@ -312,7 +312,7 @@ TXT_Error:
 				End If
 				
 			Case 5
-				If CMB_AltLossSelections.RENVEVIAListSelectedValue = 3 Then
+				If CMB_AltLossSelections.AFTListSelectedValue = 3 Then
 					'These loss coefficients are ok to be editable.
 				Else
 					'Can't modify this input field in the Equivalent length type.
@@ -320,7 +320,7 @@ TXT_Error:
 					' if the bend selected is a standard bend.
 					MSG = "Equivalent Length bend losses cannot be modified. To enter"
 					MSG = MSG & " custom loss coefficients select the User Defined type."
-					MsgBox(MSG, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+					MsgBox(MSG, MsgBoxStyle.Exclamation, AFTAppName)
 					
 					'Turns off key
 					KeyAscii = 0
@@ -366,7 +366,7 @@ TXT_Error:
 					' if the bend selected is a standard or mitered bend.
 					MSG = "Standard bend losses cannot be modified. To enter a"
 					MSG = MSG & " custom loss coefficient select the Custom type bend."
-					MsgBox(MSG, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+					MsgBox(MSG, MsgBoxStyle.Exclamation, AFTAppName)
 					
 					'Turns off key
 					KeyCode = 0
@@ -382,7 +382,7 @@ TXT_Error:
 					' if the bend selected is a standard bend.
 					MSG = "3-K bend losses cannot be modified. To enter"
 					MSG = MSG & " custom loss coefficients select the User Defined 3-K type."
-					MsgBox(MSG, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+					MsgBox(MSG, MsgBoxStyle.Exclamation, AFTAppName)
 					
 					'Turns off key
 					KeyCode = 0
@@ -413,7 +413,7 @@ TXT_Error:
 				' if the bend selected is a standard or mitered bend.
 				MSG = "Standard bend losses cannot be modified. To enter a"
 				MSG = MSG & " custom loss coefficient select the Custom type bend."
-				MsgBox(MSG, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+				MsgBox(MSG, MsgBoxStyle.Exclamation, AFTAppName)
 				
 				'Turns off key
 				KeyAscii = 0
@@ -421,7 +421,7 @@ TXT_Error:
 			Case 3
 				
 			Case 4
-				If CMB_AltLossSelections.RENVEVIAListSelectedValue = 16 Then
+				If CMB_AltLossSelections.AFTListSelectedValue = 16 Then
 					'These loss coefficients are ok to be editable.
 				Else
 					
@@ -429,7 +429,7 @@ TXT_Error:
 					' if the bend selected is a standard bend.
 					MSG = "3-K bend losses cannot be modified. To enter"
 					MSG = MSG & " custom loss coefficients select the User Defined 3-K type."
-					MsgBox(MSG, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+					MsgBox(MSG, MsgBoxStyle.Exclamation, AFTAppName)
 					
 					'Turns off key
 					KeyAscii = 0
@@ -442,7 +442,7 @@ TXT_Error:
 			Case 5
 				'Can't modify this input field in the Equivalent length type.
 				MSG = "The Adjusted Equivalent Length bend losses cannot be modified."
-				MsgBox(MSG, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+				MsgBox(MSG, MsgBoxStyle.Exclamation, AFTAppName)
 				
 				'Turns off key
 				KeyAscii = 0
@@ -483,7 +483,7 @@ TXT_Error:
 					' if the bend selected is a standard or mitered bend.
 					MSG = "Standard bend losses cannot be modified. To enter a"
 					MSG = MSG & " custom loss coefficient select the Custom type bend."
-					MsgBox(MSG, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+					MsgBox(MSG, MsgBoxStyle.Exclamation, AFTAppName)
 					
 					'Turns off key
 					KeyCode = 0
@@ -500,7 +500,7 @@ TXT_Error:
 					' if the bend selected is a standard bend.
 					MSG = "3-K bend losses cannot be modified. To enter"
 					MSG = MSG & " custom loss coefficients select the User Defined 3-K type."
-					MsgBox(MSG, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+					MsgBox(MSG, MsgBoxStyle.Exclamation, AFTAppName)
 					
 					'Turns off key
 					KeyCode = 0
@@ -515,7 +515,7 @@ TXT_Error:
 					' if the bend selected is a standard bend.
 					MSG = "Equivalent Length bend losses cannot be modified. To enter"
 					MSG = MSG & " custom loss coefficients select the User Defined type."
-					MsgBox(MSG, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+					MsgBox(MSG, MsgBoxStyle.Exclamation, AFTAppName)
 					
 					'Turns off key
 					KeyCode = 0
@@ -543,7 +543,7 @@ TXT_Error:
 				' if the bend selected is a standard or mitered bend.
 				MSG = "Standard bend losses cannot be modified. To enter a"
 				MSG = MSG & " custom loss coefficient select the Custom type bend."
-				MsgBox(MSG, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+				MsgBox(MSG, MsgBoxStyle.Exclamation, AFTAppName)
 				
 				'Turns off key
 				KeyAscii = 0
@@ -551,7 +551,7 @@ TXT_Error:
 			Case 3
 				
 			Case 4
-				If CMB_AltLossSelections.RENVEVIAListSelectedValue = 16 Then
+				If CMB_AltLossSelections.AFTListSelectedValue = 16 Then
 					'These loss coefficients are ok to be editable.
 				Else
 					
@@ -559,7 +559,7 @@ TXT_Error:
 					' if the bend selected is a standard bend.
 					MSG = "3-K bend losses cannot be modified. To enter"
 					MSG = MSG & " custom loss coefficients select the User Defined 3-K type."
-					MsgBox(MSG, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+					MsgBox(MSG, MsgBoxStyle.Exclamation, AFTAppName)
 					
 					'Turns off key
 					KeyAscii = 0
@@ -568,7 +568,7 @@ TXT_Error:
 				End If
 				
 			Case 5
-				If CMB_AltLossSelections.RENVEVIAListSelectedValue = 3 Then
+				If CMB_AltLossSelections.AFTListSelectedValue = 3 Then
 					'These loss coefficients are ok to be editable.
 				Else
 					'Can't modify this input field in the Equivalent length type.
@@ -577,7 +577,7 @@ TXT_Error:
 					' if the bend selected is a standard bend.
 					MSG = "Equivalent Length bend losses cannot be modified. To enter"
 					MSG = MSG & " custom loss coefficients select the User Defined type."
-					MsgBox(MSG, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+					MsgBox(MSG, MsgBoxStyle.Exclamation, AFTAppName)
 					
 					'Turns off key
 					KeyAscii = 0
@@ -634,9 +634,9 @@ TXT_Error:
 						' A ratio above 20 is still kept; this warning comes after the loss has
 						' already been recalculated.
 						msg = "R/d ratios greater than 20 are outside the data range"
-						msg = msg & " used by " & RENVEVIAAppName & ". The value returned was extrapolated."
+						msg = msg & " used by " & AFTAppName & ". The value returned was extrapolated."
 						
-						MsgBox(msg, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+						MsgBox(msg, MsgBoxStyle.Exclamation, AFTAppName)
 						
 					End If
 					
@@ -649,7 +649,7 @@ TXT_Error:
 		
 TXT_Error: 
 		
-		MsgBox(msg, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+		MsgBox(msg, MsgBoxStyle.Exclamation, AFTAppName)
 		
 		' Only the sign is removed, so "-0.5" becomes "0.5". That is still below 1 and is rejected
 		' again on the next Leave.
@@ -762,7 +762,7 @@ TXT_Error:
 					Dim MSG As String
 					MSG = "Only real numbers are allowed."
 					MSG = MSG & " Please enter a new value."
-					MsgBox(MSG, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+					MsgBox(MSG, MsgBoxStyle.Exclamation, AFTAppName)
 					' Cancel keeps the editor open on the rejected text so it can be corrected.
 					eventArgs.Cancel = True
 					Exit Sub

@@ -28,7 +28,7 @@ Public Class ExcelExport
                 msg &= "Select 'No' to append to the existing file." & ControlChars.NewLine
                 msg &= "Select 'Cancel' to cancel this process." & ControlChars.NewLine
 
-                result = MsgBox(msg, MsgBoxStyle.YesNoCancel, RENVEVIAAppName)
+                result = MsgBox(msg, MsgBoxStyle.YesNoCancel, AFTAppName)
                 Select Case result
                     Case Windows.Forms.DialogResult.Yes
                         Try

@@ -57,7 +57,7 @@ Friend Class ExcelExportForm
             End If
         Next
         If AllHidden Then
-            MsgBox("You must select at least one category to be displayed.", vbExclamation, RENVEVIAAppName)
+            MsgBox("You must select at least one category to be displayed.", vbExclamation, AFTAppName)
             Exit Sub
         End If
 
@@ -117,7 +117,7 @@ Friend Class ExcelExportForm
         ' already running one.
         ExcelApp = CType(Activator.CreateInstance(Type.GetTypeFromCLSID(ExcelAppID)), Microsoft.Office.Interop.Excel.Application)
         If ExcelApp Is Nothing Then
-            MsgBox("Excel could not be started.", vbExclamation, RENVEVIAAppName)
+            MsgBox("Excel could not be started.", vbExclamation, AFTAppName)
             Return False
         End If
         ' Also suppresses Excel's overwrite prompt when SaveAs replaces a file.
@@ -148,7 +148,7 @@ Friend Class ExcelExportForm
                 IsNewSpreadsheet = True
             End If
         Catch ex As COMException 'Spreadsheet locked by another process etc
-            MsgBox("The selected spreadsheet is locked. Make sure it is not already open in Excel.", vbExclamation, RENVEVIAAppName)
+            MsgBox("The selected spreadsheet is locked. Make sure it is not already open in Excel.", vbExclamation, AFTAppName)
             'Cleanup
             If xlBook IsNot Nothing Then
                 xlBook.Close()
@@ -216,7 +216,7 @@ Friend Class ExcelExportForm
         xlBook.Close(SaveChanges:=True)
         ExcelApp.Quit()
 
-        MsgBox("Cost data has been exported to '" & FilePath & "'", vbInformation, RENVEVIAAppName)
+        MsgBox("Cost data has been exported to '" & FilePath & "'", vbInformation, AFTAppName)
         Return True
 
     End Function

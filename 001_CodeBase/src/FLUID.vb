@@ -221,16 +221,16 @@ Module FLUID
             ' GetCPVersionFromFile returns "0" on any read failure, so an unreadable version file
             ' is reported as missing data files.
             If ctrlcpver = "0" Or Len(ctrlcpver) = 0 Then
-                msg = "Cannot find the Chempak data files. Please check the path listed for 'ChempakDataPath' in the 'control.renvevia' file and restart " & RENVEVIAAppName & "."
+                msg = "Cannot find the Chempak data files. Please check the path listed for 'ChempakDataPath' in the 'control.renvevia' file and restart " & AFTAppName & "."
             Else
-                msg = RENVEVIAAppName & " cannot work with the version of Chempak currently installed."
+                msg = AFTAppName & " cannot work with the version of Chempak currently installed."
                 msg = msg & vbNewLine & vbNewLine & "Required version: " & ChempakVersionRequired
                 msg = msg & vbNewLine & "Installed version: " & ctrlcpver
 
                 ' The whole version strings are compared as numbers here only to choose which side
                 ' the message asks to update.
                 If CommonNumbers.CSingle(ctrlcpver, False, False) > CommonNumbers.CSingle(ChempakVersionRequired, False, False) Then
-                    msg = msg & vbNewLine & vbNewLine & "Please install an updated version of " & RENVEVIAAppName & "."
+                    msg = msg & vbNewLine & vbNewLine & "Please install an updated version of " & AFTAppName & "."
                 Else
                     msg = msg & vbNewLine & vbNewLine & "Please install an updated version of Chempak."
                 End If
@@ -470,7 +470,7 @@ Module FLUID
         If Err.Number > 0 Then
 
             chempakLoadMessage = "Cannot find Chempak data file " & CPFluidInfoFilename & ". Chempak fluids cannot be loaded."
-            MsgBox(chempakLoadMessage, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+            MsgBox(chempakLoadMessage, MsgBoxStyle.Exclamation, AFTAppName)
             ' A count of 0 marks that no fluids were loaded. ChempakFluid still holds 826 empty
             ' entries from the ReDim above.
             NumChempakFluids = 0
@@ -485,7 +485,7 @@ Module FLUID
             If Err.Number > 0 Then
 
                 chempakLoadMessage = "Cannot find Chempak data file " & CPConstantsFilename & ". Chempak fluids cannot be loaded."
-                MsgBox(chempakLoadMessage, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+                MsgBox(chempakLoadMessage, MsgBoxStyle.Exclamation, AFTAppName)
                 NumChempakFluids = 0
 
             Else
@@ -854,7 +854,7 @@ Module FLUID
         ' The name dialog is shown again until the user enters text or cancels. Pressing OK with
         ' empty text does not end the search.
         While (NewName.DialogResult <> System.Windows.Forms.DialogResult.Cancel) And (Len(NewName.TXT_Name.Text) <= 0)
-            If Len(NewName.TXT_Name.Text) = 0 Then MsgBox("Please enter a search text.", MsgBoxStyle.Information, RENVEVIAAppName)
+            If Len(NewName.TXT_Name.Text) = 0 Then MsgBox("Please enter a search text.", MsgBoxStyle.Information, AFTAppName)
             NewName.ShowDialog()
         End While
 
@@ -863,7 +863,7 @@ Module FLUID
             Exit Sub
         Else
 
-            SearchValue = ToUpperRENVEVIA(NewName.TXT_Name.Text)
+            SearchValue = ToUpperAFT(NewName.TXT_Name.Text)
             NewName.Close()
             NumberFound = 0
 
@@ -875,14 +875,14 @@ Module FLUID
                 ' its own row, labelled with the column text and the fluid name in parentheses, so
                 ' one fluid can appear several times.
                 For PropertyIndex = 0 To .Items.Count - 1
-                    If InStr(ToUpperRENVEVIA(.Items(PropertyIndex).Text), SearchValue) > 0 Then
+                    If InStr(ToUpperAFT(.Items(PropertyIndex).Text), SearchValue) > 0 Then
                         NumberFound = NumberFound + 1
-                        FoundFormState.LST_Results.RENVEVIAListAdd(.Items(PropertyIndex).Text, SysPropGetIR(.Items(PropertyIndex).Tag))
+                        FoundFormState.LST_Results.AFTListAdd(.Items(PropertyIndex).Text, SysPropGetIR(.Items(PropertyIndex).Tag))
                     Else
                         For TempSearchIndex = 1 To .Columns.Count - 1
-                            If InStr(ToUpperRENVEVIA(.Items(PropertyIndex).SubItems(TempSearchIndex).Text), ToUpperRENVEVIA(SearchValue)) > 0 Then
+                            If InStr(ToUpperAFT(.Items(PropertyIndex).SubItems(TempSearchIndex).Text), ToUpperAFT(SearchValue)) > 0 Then
                                 NumberFound = NumberFound + 1
-                                FoundFormState.LST_Results.RENVEVIAListAdd(.Items(PropertyIndex).SubItems(TempSearchIndex).Text & " (" & .Items(PropertyIndex).Text & ")", SysPropGetIR(.Items(PropertyIndex).Tag))
+                                FoundFormState.LST_Results.AFTListAdd(.Items(PropertyIndex).SubItems(TempSearchIndex).Text & " (" & .Items(PropertyIndex).Text & ")", SysPropGetIR(.Items(PropertyIndex).Tag))
                             End If
                         Next TempSearchIndex
                     End If

@@ -101,7 +101,7 @@ Partial Friend Class FlowJctForm
             If Not IsNumeric(TXT_Flow.Text) Then
                 Msg = "Only real numbers are allowed for flow rates."
                 Msg &= " Please enter a new flow rate."
-                MsgBox(Msg, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+                MsgBox(Msg, MsgBoxStyle.Exclamation, AFTAppName)
                 TAB_Specs.SelectedTab = TAB_FlowModel
                 TXT_Flow.Focus()
                 TXT_Flow.SelectionStart = 0
@@ -113,7 +113,7 @@ Partial Friend Class FlowJctForm
                 TXT_Flow.Text = ToSTR(CSingle(TXT_Flow.Text, False, False))
                 If CSingle(TXT_Flow.Text, False, False) <= 0 Then
                     Msg = "Only positive flow rates can be accepted for this junction type. Please enter a new flow rate."
-                    MsgBox(Msg, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+                    MsgBox(Msg, MsgBoxStyle.Exclamation, AFTAppName)
                     TAB_Specs.SelectedTab = TAB_FlowModel
                     TXT_Flow.Focus()
                     TXT_Flow.SelectionStart = 0
@@ -434,26 +434,26 @@ Partial Friend Class FlowJctForm
 						' defaults. A stored value missing from a list leaves that combo
 						' unchanged.
 						If FlowKnown.EventParameter(TransIndex) >= 0 Then
-							GotInt = CMB_EventParameter_FirstEvent.RENVEVIAListGetIndex(FlowKnown.EventParameter(TransIndex))
+							GotInt = CMB_EventParameter_FirstEvent.AFTListGetIndex(FlowKnown.EventParameter(TransIndex))
 							If GotInt >= 0 Then CMB_EventParameter_FirstEvent.SelectedIndex = GotInt
 
-							GotInt = CMB_EventOperator_FirstEvent.RENVEVIAListGetIndex(FlowKnown.EventOperator(TransIndex))
+							GotInt = CMB_EventOperator_FirstEvent.AFTListGetIndex(FlowKnown.EventOperator(TransIndex))
 							If GotInt >= 0 Then CMB_EventOperator_FirstEvent.SelectedIndex = GotInt
 
 							If Change_ComboBox_ListIndex(CMB_EventValueUnits_FirstEvent, FlowKnown.EventValueUnits(TransIndex), False, False, False) Then
                                 Me.TXT_EventValue_FirstEvent.Text = ToSTR(FlowKnown.EventValue(TransIndex))
 							End If
 
-							GotInt = CMB_EventFirstLocation_FirstEvent.RENVEVIAListGetIndex(FlowKnown.EventFirstLocation(TransIndex))
+							GotInt = CMB_EventFirstLocation_FirstEvent.AFTListGetIndex(FlowKnown.EventFirstLocation(TransIndex))
 							If GotInt >= 0 Then CMB_EventFirstLocation_FirstEvent.SelectedIndex = GotInt
 
-							GotInt = CMB_EventFirstObject_FirstEvent.RENVEVIAListGetIndex(FlowKnown.EventFirstObject(TransIndex))
+							GotInt = CMB_EventFirstObject_FirstEvent.AFTListGetIndex(FlowKnown.EventFirstObject(TransIndex))
 							If GotInt >= 0 Then CMB_EventFirstObject_FirstEvent.SelectedIndex = GotInt
 
-							GotInt = CMB_EventSecondLocation_FirstEvent.RENVEVIAListGetIndex(FlowKnown.EventSecondLocation(TransIndex))
+							GotInt = CMB_EventSecondLocation_FirstEvent.AFTListGetIndex(FlowKnown.EventSecondLocation(TransIndex))
 							If GotInt >= 0 Then CMB_EventSecondLocation_FirstEvent.SelectedIndex = GotInt
 
-							GotInt = CMB_EventSecondObject_FirstEvent.RENVEVIAListGetIndex(FlowKnown.EventSecondObject(TransIndex))
+							GotInt = CMB_EventSecondObject_FirstEvent.AFTListGetIndex(FlowKnown.EventSecondObject(TransIndex))
 							If GotInt >= 0 Then CMB_EventSecondObject_FirstEvent.SelectedIndex = GotInt
 						End If
 					End If
@@ -461,26 +461,26 @@ Partial Friend Class FlowJctForm
 					If FlowKnown.AbsoluteTime >= 2 Then 'less than 2 does not have a selected event
 						LoadEventsinCombo(CMB_EventParameter_SecondEvent)
 						If FlowKnown.EventParameter(TransIndex) >= 0 Then
-							GotInt = CMB_EventParameter_SecondEvent.RENVEVIAListGetIndex(FlowKnown.EventParameter(TransIndex))
+							GotInt = CMB_EventParameter_SecondEvent.AFTListGetIndex(FlowKnown.EventParameter(TransIndex))
 							If GotInt >= 0 Then CMB_EventParameter_SecondEvent.SelectedIndex = GotInt
 
-							GotInt = CMB_EventOperator_SecondEvent.RENVEVIAListGetIndex(FlowKnown.EventOperator(TransIndex))
+							GotInt = CMB_EventOperator_SecondEvent.AFTListGetIndex(FlowKnown.EventOperator(TransIndex))
 							If GotInt >= 0 Then CMB_EventOperator_SecondEvent.SelectedIndex = GotInt
 
 							If Change_ComboBox_ListIndex(CMB_EventValueUnits_SecondEvent, FlowKnown.EventValueUnits(TransIndex), False, False, False) Then
                                 Me.TXT_EventValue_SecondEvent.Text = ToSTR(FlowKnown.EventValue(TransIndex))
 							End If
 
-							GotInt = CMB_EventFirstLocation_SecondEvent.RENVEVIAListGetIndex(FlowKnown.EventFirstLocation(TransIndex))
+							GotInt = CMB_EventFirstLocation_SecondEvent.AFTListGetIndex(FlowKnown.EventFirstLocation(TransIndex))
 							If GotInt >= 0 Then CMB_EventFirstLocation_SecondEvent.SelectedIndex = GotInt
 
-							GotInt = CMB_EventFirstObject_SecondEvent.RENVEVIAListGetIndex(FlowKnown.EventFirstObject(TransIndex))
+							GotInt = CMB_EventFirstObject_SecondEvent.AFTListGetIndex(FlowKnown.EventFirstObject(TransIndex))
 							If GotInt >= 0 Then CMB_EventFirstObject_SecondEvent.SelectedIndex = GotInt
 
-							GotInt = CMB_EventSecondLocation_SecondEvent.RENVEVIAListGetIndex(FlowKnown.EventSecondLocation(TransIndex))
+							GotInt = CMB_EventSecondLocation_SecondEvent.AFTListGetIndex(FlowKnown.EventSecondLocation(TransIndex))
 							If GotInt >= 0 Then CMB_EventSecondLocation_SecondEvent.SelectedIndex = GotInt
 
-							GotInt = CMB_EventSecondObject_SecondEvent.RENVEVIAListGetIndex(FlowKnown.EventSecondObject(TransIndex))
+							GotInt = CMB_EventSecondObject_SecondEvent.AFTListGetIndex(FlowKnown.EventSecondObject(TransIndex))
 							If GotInt >= 0 Then CMB_EventSecondObject_SecondEvent.SelectedIndex = GotInt
 						End If
 					End If

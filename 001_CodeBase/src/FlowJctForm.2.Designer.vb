@@ -11,14 +11,14 @@ Partial Class FlowJctForm
     Public WithEvents OPT_StartTransient_Single As System.Windows.Forms.RadioButton
     Public WithEvents OPT_StartTransient_Time As System.Windows.Forms.RadioButton
     Public WithEvents OPT_StartTransient_DualCyclic As System.Windows.Forms.RadioButton
-    Public WithEvents CMB_EventOperator_FirstEvent As RENVEVIAComboBox
-    Public WithEvents CMB_EventSecondObject_FirstEvent As RENVEVIAComboBox
-    Public WithEvents CMB_EventSecondLocation_FirstEvent As RENVEVIAComboBox
-    Public WithEvents CMB_EventFirstObject_FirstEvent As RENVEVIAComboBox
-    Public WithEvents CMB_EventFirstLocation_FirstEvent As RENVEVIAComboBox
+    Public WithEvents CMB_EventOperator_FirstEvent As AFTComboBox
+    Public WithEvents CMB_EventSecondObject_FirstEvent As AFTComboBox
+    Public WithEvents CMB_EventSecondLocation_FirstEvent As AFTComboBox
+    Public WithEvents CMB_EventFirstObject_FirstEvent As AFTComboBox
+    Public WithEvents CMB_EventFirstLocation_FirstEvent As AFTComboBox
     Public WithEvents TXT_EventValue_FirstEvent As System.Windows.Forms.TextBox
-    Public WithEvents CMB_EventValueUnits_FirstEvent As RENVEVIAComboBox
-    Public WithEvents CMB_EventParameter_FirstEvent As RENVEVIAComboBox
+    Public WithEvents CMB_EventValueUnits_FirstEvent As AFTComboBox
+    Public WithEvents CMB_EventParameter_FirstEvent As AFTComboBox
     Public WithEvents LBL_Operator_FirstEvent As System.Windows.Forms.Label
     Public WithEvents LBL_EventSecondObject_FirstEvent As System.Windows.Forms.Label
     Public WithEvents LBL_EventFirstObject_FirstEvent As System.Windows.Forms.Label
@@ -26,14 +26,14 @@ Partial Class FlowJctForm
     Public WithEvents LBL_EventParameter_FirstEvent As System.Windows.Forms.Label
     Public WithEvents FRM_EventTab_FirstEvent As System.Windows.Forms.Panel
     Public WithEvents TAB_Event_FirstEvent As C1.Win.C1Command.C1DockingTabPage
-    Public WithEvents CMB_EventParameter_SecondEvent As RENVEVIAComboBox
-    Public WithEvents CMB_EventValueUnits_SecondEvent As RENVEVIAComboBox
+    Public WithEvents CMB_EventParameter_SecondEvent As AFTComboBox
+    Public WithEvents CMB_EventValueUnits_SecondEvent As AFTComboBox
     Public WithEvents TXT_EventValue_SecondEvent As System.Windows.Forms.TextBox
-    Public WithEvents CMB_EventFirstLocation_SecondEvent As RENVEVIAComboBox
-    Public WithEvents CMB_EventFirstObject_SecondEvent As RENVEVIAComboBox
-    Public WithEvents CMB_EventSecondLocation_SecondEvent As RENVEVIAComboBox
-    Public WithEvents CMB_EventSecondObject_SecondEvent As RENVEVIAComboBox
-    Public WithEvents CMB_EventOperator_SecondEvent As RENVEVIAComboBox
+    Public WithEvents CMB_EventFirstLocation_SecondEvent As AFTComboBox
+    Public WithEvents CMB_EventFirstObject_SecondEvent As AFTComboBox
+    Public WithEvents CMB_EventSecondLocation_SecondEvent As AFTComboBox
+    Public WithEvents CMB_EventSecondObject_SecondEvent As AFTComboBox
+    Public WithEvents CMB_EventOperator_SecondEvent As AFTComboBox
     Public WithEvents LBL_EventParameter_SecondEvent As System.Windows.Forms.Label
     Public WithEvents LBL_EventValue_SecondEvent As System.Windows.Forms.Label
     Public WithEvents LBL_EventFirstObject_SecondEvent As System.Windows.Forms.Label
@@ -49,7 +49,7 @@ Partial Class FlowJctForm
     Public WithEvents LBL_InfinitePipe As System.Windows.Forms.Label
     Public WithEvents FRM_ApplyTransient As System.Windows.Forms.GroupBox
     Public WithEvents CHK_Periodic As System.Windows.Forms.CheckBox
-    Public WithEvents CMB_AmplitudeUnits As RENVEVIAComboBox
+    Public WithEvents CMB_AmplitudeUnits As AFTComboBox
     Public WithEvents TXT_Amplitude As System.Windows.Forms.TextBox
     Public WithEvents TXT_Frequency As System.Windows.Forms.TextBox
     Public WithEvents CHK_ChoppedSine As System.Windows.Forms.CheckBox
@@ -60,6 +60,6 @@ Partial Class FlowJctForm
     Public WithEvents TAB_Transient As C1.Win.C1Command.C1DockingTabPage
     Public WithEvents CHK_ReferencePressure As System.Windows.Forms.CheckBox
     Public WithEvents TXT_ReferencePressure As System.Windows.Forms.TextBox
-    Public WithEvents CMB_ReferencePressureUnits As RENVEVIAComboBox
+    Public WithEvents CMB_ReferencePressureUnits As AFTComboBox
 
 End Class

@@ -5,7 +5,7 @@ Partial Class FlowJctForm
     Public WithEvents OPT_ReferencePressure_Head As System.Windows.Forms.RadioButton
     Public WithEvents FRM_ReferencePressure As System.Windows.Forms.GroupBox
     Public WithEvents BTN_ChangeIcon As System.Windows.Forms.Button
-    Public WithEvents CMB_IconSize As RENVEVIAComboBox
+    Public WithEvents CMB_IconSize As AFTComboBox
     Public WithEvents CHK_DefaultIconSize As System.Windows.Forms.CheckBox
     Public WithEvents IMG_Icon As System.Windows.Forms.PictureBox
     Public WithEvents LBL_IconSize As System.Windows.Forms.Label
@@ -13,9 +13,9 @@ Partial Class FlowJctForm
     Public WithEvents TXT_DesignFactorJct As System.Windows.Forms.TextBox
     Public WithEvents LBL_DesignFactorJct As System.Windows.Forms.Label
     Public WithEvents FRM_Design As System.Windows.Forms.GroupBox
-    Public WithEvents CMB_InitialTemperatureUnits As RENVEVIAComboBox
+    Public WithEvents CMB_InitialTemperatureUnits As AFTComboBox
     Public WithEvents TXT_InitialTemperature As System.Windows.Forms.TextBox
-    Public WithEvents CMB_InitialPressureUnits As RENVEVIAComboBox
+    Public WithEvents CMB_InitialPressureUnits As AFTComboBox
     Public WithEvents TXT_InitialPressure As System.Windows.Forms.TextBox
     Public WithEvents OPT_InitialPressure_Pressure As System.Windows.Forms.RadioButton
     Public WithEvents OPT_InitialPressure_Head As System.Windows.Forms.RadioButton
@@ -33,7 +33,7 @@ Partial Class FlowJctForm
     Public WithEvents FRM_SpecialCondition As System.Windows.Forms.GroupBox
     Public WithEvents _FRM_TabFolder_2 As System.Windows.Forms.Panel
     Public WithEvents TAB_Optional As C1.Win.C1Command.C1DockingTabPage
-    Public WithEvents LST_CostsInfo As RENVEVIAListBox
+    Public WithEvents LST_CostsInfo As AFTListBox
     Public WithEvents BTN_SetJctCost As System.Windows.Forms.Button
     Public WithEvents OPT_IncludeCost_DoNotInclude As System.Windows.Forms.RadioButton
     Public WithEvents OPT_IncludeCost_CostReportOnly As System.Windows.Forms.RadioButton
@@ -46,7 +46,7 @@ Partial Class FlowJctForm
     Public WithEvents TXT_Notes As System.Windows.Forms.TextBox
     Public WithEvents _FRM_TabFolder_4 As System.Windows.Forms.Panel
     Public WithEvents TAB_Notes As C1.Win.C1Command.C1DockingTabPage
-    Public WithEvents LST_Undefined As RENVEVIAListBox
+    Public WithEvents LST_Undefined As AFTListBox
     Public WithEvents LBL_Undefined As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_5 As System.Windows.Forms.Panel
     Public WithEvents TAB_Status As C1.Win.C1Command.C1DockingTabPage

@@ -55,8 +55,8 @@ Partial Friend Class FlowJctForm
             For I = 0 To 1
                 If I = 0 Then
                     If .AbsoluteTime >= 1 Then
-                        .EventParameter(I) = CMB_EventParameter_FirstEvent.RENVEVIAListSelectedValue
-                        .EventOperator(I) = CMB_EventOperator_FirstEvent.RENVEVIAListSelectedValue
+                        .EventParameter(I) = CMB_EventParameter_FirstEvent.AFTListSelectedValue
+                        .EventOperator(I) = CMB_EventOperator_FirstEvent.AFTListSelectedValue
                         ' An empty value box stores 0 with units "None" rather than failing the
                         ' conversion.
                         If Len(TXT_EventValue_FirstEvent.Text) > 0 Then
@@ -68,15 +68,15 @@ Partial Friend Class FlowJctForm
                         End If
                         ' A combo with no selection leaves the stored location or object
                         ' unchanged.
-                        If CMB_EventFirstLocation_FirstEvent.SelectedIndex >= 0 Then .EventFirstLocation(I) = CMB_EventFirstLocation_FirstEvent.RENVEVIAListSelectedValue
-                        If CMB_EventFirstObject_FirstEvent.SelectedIndex >= 0 Then .EventFirstObject(I) = CMB_EventFirstObject_FirstEvent.RENVEVIAListSelectedValue
-                        If CMB_EventSecondLocation_FirstEvent.SelectedIndex >= 0 Then .EventSecondLocation(I) = CMB_EventSecondLocation_FirstEvent.RENVEVIAListSelectedValue
-                        If CMB_EventSecondObject_FirstEvent.SelectedIndex >= 0 Then .EventSecondObject(I) = CMB_EventSecondObject_FirstEvent.RENVEVIAListSelectedValue
+                        If CMB_EventFirstLocation_FirstEvent.SelectedIndex >= 0 Then .EventFirstLocation(I) = CMB_EventFirstLocation_FirstEvent.AFTListSelectedValue
+                        If CMB_EventFirstObject_FirstEvent.SelectedIndex >= 0 Then .EventFirstObject(I) = CMB_EventFirstObject_FirstEvent.AFTListSelectedValue
+                        If CMB_EventSecondLocation_FirstEvent.SelectedIndex >= 0 Then .EventSecondLocation(I) = CMB_EventSecondLocation_FirstEvent.AFTListSelectedValue
+                        If CMB_EventSecondObject_FirstEvent.SelectedIndex >= 0 Then .EventSecondObject(I) = CMB_EventSecondObject_FirstEvent.AFTListSelectedValue
                     End If
                 Else
                     If .AbsoluteTime >= 2 Then
-                        .EventParameter(I) = CMB_EventParameter_SecondEvent.RENVEVIAListSelectedValue
-                        .EventOperator(I) = CMB_EventOperator_SecondEvent.RENVEVIAListSelectedValue
+                        .EventParameter(I) = CMB_EventParameter_SecondEvent.AFTListSelectedValue
+                        .EventOperator(I) = CMB_EventOperator_SecondEvent.AFTListSelectedValue
                         If Len(TXT_EventValue_SecondEvent.Text) > 0 Then
                             .EventValue(I) = CSingle(TXT_EventValue_SecondEvent.Text, False, False)
                             .EventValueUnits(I) = Trim(CMB_EventValueUnits_SecondEvent.Text)
@@ -84,10 +84,10 @@ Partial Friend Class FlowJctForm
                             .EventValue(I) = 0.0#
                             .EventValueUnits(I) = "None"
                         End If
-                        If CMB_EventFirstLocation_SecondEvent.SelectedIndex >= 0 Then .EventFirstLocation(I) = CMB_EventFirstLocation_SecondEvent.RENVEVIAListSelectedValue
-                        If CMB_EventFirstObject_SecondEvent.SelectedIndex >= 0 Then .EventFirstObject(I) = CMB_EventFirstObject_SecondEvent.RENVEVIAListSelectedValue
-                        If CMB_EventSecondLocation_SecondEvent.SelectedIndex >= 0 Then .EventSecondLocation(I) = CMB_EventSecondLocation_SecondEvent.RENVEVIAListSelectedValue
-                        If CMB_EventSecondObject_SecondEvent.SelectedIndex >= 0 Then .EventSecondObject(I) = CMB_EventSecondObject_SecondEvent.RENVEVIAListSelectedValue
+                        If CMB_EventFirstLocation_SecondEvent.SelectedIndex >= 0 Then .EventFirstLocation(I) = CMB_EventFirstLocation_SecondEvent.AFTListSelectedValue
+                        If CMB_EventFirstObject_SecondEvent.SelectedIndex >= 0 Then .EventFirstObject(I) = CMB_EventFirstObject_SecondEvent.AFTListSelectedValue
+                        If CMB_EventSecondLocation_SecondEvent.SelectedIndex >= 0 Then .EventSecondLocation(I) = CMB_EventSecondLocation_SecondEvent.AFTListSelectedValue
+                        If CMB_EventSecondObject_SecondEvent.SelectedIndex >= 0 Then .EventSecondObject(I) = CMB_EventSecondObject_SecondEvent.AFTListSelectedValue
                     End If
                 End If
             Next I
@@ -407,7 +407,7 @@ Partial Friend Class FlowJctForm
 
         If FormUsage = specwinUsageEnum.specwinUsageNormal Then
             If Not FormJctObj.JFlowKnown.SteadyTransientConsistent(FormJctObj, BadString) Then
-                MsgBox(BadString, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+                MsgBox(BadString, MsgBoxStyle.Exclamation, AFTAppName)
                 UnloadJctData = False
                 Exit Function
             End If
@@ -551,7 +551,7 @@ Partial Friend Class FlowJctForm
         ' LoadDataFromCustomObj resets it.
         If tempIndex <= 0 Then
             Dim MSG As String = "Could not find specified custom junction type in user database."
-            MsgBox(MSG, MsgBoxStyle.Information, RENVEVIAAppName)
+            MsgBox(MSG, MsgBoxStyle.Information, AFTAppName)
             LoadFlag = False
             Exit Sub
         End If
@@ -575,10 +575,10 @@ Partial Friend Class FlowJctForm
 
         ' The parent entry is always at index 0 and is copied with number 0.
         If SameAsText = "Parent Junction Data" And CMB_SameAs.SelectedIndex = 0 Then
-            LID = CMB_SameAs.RENVEVIAListSelectedValue
+            LID = CMB_SameAs.AFTListSelectedValue
             Call CopyOtherJct(LID, 0, True)
         Else
-            LID = CMB_SameAs.RENVEVIAListSelectedValue
+            LID = CMB_SameAs.AFTListSelectedValue
             LC = JctObj(LID).Number
             ' Picking the current junction does nothing, and the selection is left as it is.
             If LID = CurrentJctIndex Then Exit Sub

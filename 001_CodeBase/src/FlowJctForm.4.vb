@@ -83,7 +83,7 @@ Partial Friend Class FlowJctForm
         ' The parent entry is added only when a parent exists. It is inserted at the top and then
         ' deselected, so opening the form never applies parent data by itself.
         If parentJct > 0 Then
-            CMB_SameAs.RENVEVIAListInsert(0, "Parent Junction Data", parentJct)
+            CMB_SameAs.AFTListInsert(0, "Parent Junction Data", parentJct)
             CMB_SameAs.SelectedIndex = -1
         End If
 
@@ -119,7 +119,7 @@ Partial Friend Class FlowJctForm
         With LST_Undefined
             ' Any selection is cleared at once, so the list stays display-only. An empty list is
             ' left alone.
-            If .RENVEVIAList.Count > 0 Then .SelectedIndex = -1
+            If .AFTList.Count > 0 Then .SelectedIndex = -1
         End With
 
     End Sub
@@ -279,7 +279,7 @@ Partial Friend Class FlowJctForm
             ' The alerts are cleared first, so unchecked items are removed and rechecked items are
             ' not added twice.
             .ClearAllDesignAlerts()
-            Dim da As RENVEVIAListItem
+            Dim da As AFTListItem
             For Each da In LST_DesignAlerts.CheckedItems
                 .AddDesignAlert(da.Value, 2, objtypesEnum.objtypeJct)
             Next
@@ -453,7 +453,7 @@ Partial Friend Class FlowJctForm
         With CMB_EventParameter_FirstEvent
             ' SelectedIndex is -1 when the combo is cleared, and no event fields are loaded then.
             If .SelectedIndex >= 0 Then
-                Dim selectedEvent As Integer = CMB_EventParameter_FirstEvent.RENVEVIAListSelectedValue()
+                Dim selectedEvent As Integer = CMB_EventParameter_FirstEvent.AFTListSelectedValue()
                 ' The last argument picks the event slot: 0 for the first event, 1 for the second.
                 Call LoadFieldsforEvent(selectedEvent, FRM_EventTab_FirstEvent, Me, 0)
             End If
@@ -463,7 +463,7 @@ Partial Friend Class FlowJctForm
     Private Sub CMB_EventParameter_SecondEvent_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles CMB_EventParameter_SecondEvent.SelectedIndexChanged
         With CMB_EventParameter_SecondEvent
             If .SelectedIndex >= 0 Then
-                Dim selectedEvent As Integer = CMB_EventParameter_SecondEvent.RENVEVIAListSelectedValue()
+                Dim selectedEvent As Integer = CMB_EventParameter_SecondEvent.AFTListSelectedValue()
                 Call LoadFieldsforEvent(selectedEvent, FRM_EventTab_SecondEvent, Me, 1)
             End If
         End With
@@ -498,7 +498,7 @@ Partial Friend Class FlowJctForm
             ElseIf Not IsNumeric(.EditText) Then
                 sText = "Only real numbers are allowed."
                 sText = sText + " Please enter a new value."
-                MsgBox(sText, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+                MsgBox(sText, MsgBoxStyle.Exclamation, AFTAppName)
                 e.Cancel = True
                 Exit Sub
             End If
@@ -518,7 +518,7 @@ Partial Friend Class FlowJctForm
             ElseIf Not IsNumeric(.EditText) Then
                 sText = "Only real numbers are allowed."
                 sText = sText + " Please enter a new value."
-                MsgBox(sText, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+                MsgBox(sText, MsgBoxStyle.Exclamation, AFTAppName)
                 e.Cancel = True
                 Exit Sub
             End If

@@ -20,8 +20,8 @@ Partial Class FluidEditListForm
 	Private components As System.ComponentModel.IContainer
 	Public ToolTip1 As System.Windows.Forms.ToolTip
     Public WithEvents CHK_Include As System.Windows.Forms.CheckBox
-    Public WithEvents LST_Properties As RENVEVIAListBox
-    Public WithEvents CMB_GraphPropertyTypes As RENVEVIAComboBox
+    Public WithEvents LST_Properties As AFTListBox
+    Public WithEvents CMB_GraphPropertyTypes As AFTComboBox
     Public WithEvents BTN_Graph As System.Windows.Forms.Button
     Public WithEvents FRA_Graph As System.Windows.Forms.GroupBox
     Public WithEvents BTN_Close As System.Windows.Forms.Button
@@ -30,7 +30,7 @@ Partial Class FluidEditListForm
     Public WithEvents BTN_AddFluid As System.Windows.Forms.Button
     Public WithEvents BTN_DeleteFluid As System.Windows.Forms.Button
     Public WithEvents BTN_ChangeFluidConstants As System.Windows.Forms.Button
-    Public WithEvents LST_Fluid As RENVEVIAListBox
+    Public WithEvents LST_Fluid As AFTListBox
     Public WithEvents LBL_ReadOnly As System.Windows.Forms.Label
     Public WithEvents LBL_Properties As System.Windows.Forms.Label
     Public WithEvents LBL_Fluid As System.Windows.Forms.Label
@@ -42,7 +42,7 @@ Partial Class FluidEditListForm
         Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
         Me.CHK_Include = New System.Windows.Forms.CheckBox()
         Me.FRA_Graph = New System.Windows.Forms.GroupBox()
-        Me.CMB_GraphPropertyTypes = New RENVEVIAComboBox()
+        Me.CMB_GraphPropertyTypes = New AFTComboBox()
         Me.BTN_Graph = New System.Windows.Forms.Button()
         Me.BTN_Close = New System.Windows.Forms.Button()
         Me.BTN_Help = New System.Windows.Forms.Button()
@@ -53,8 +53,8 @@ Partial Class FluidEditListForm
         Me.LBL_ReadOnly = New System.Windows.Forms.Label()
         Me.LBL_Properties = New System.Windows.Forms.Label()
         Me.LBL_Fluid = New System.Windows.Forms.Label()
-        Me.LST_Properties = New RENVEVIAListBox()
-        Me.LST_Fluid = New RENVEVIAListBox()
+        Me.LST_Properties = New AFTListBox()
+        Me.LST_Fluid = New AFTListBox()
         Me.FRA_Graph.SuspendLayout()
         Me.SuspendLayout()
         '

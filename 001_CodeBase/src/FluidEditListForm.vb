@@ -98,7 +98,7 @@ Friend Class FluidEditListForm
                     'Now add the custom fluid
                     CUSTOM.AddCustomFluid(CurrentFluidObj)
                     '// Add the Fluid to the LST
-                    LST_Fluid.RENVEVIAListAdd(CurrentFluidObj.FluidName, NumCustomFluids)
+                    LST_Fluid.AFTListAdd(CurrentFluidObj.FluidName, NumCustomFluids)
                     ' Clearing the selection first makes the next assignment a real change.
                     ' SelectedIndexChanged then loads the new fluid even if it lands on the index
                     ' that was selected before.
@@ -123,10 +123,10 @@ Friend Class FluidEditListForm
 
         If LST_Fluid.SelectedIndex < 0 Then
             MsgString = "No Fluid is currently selected."
-            MsgBox(MsgString, MsgBoxStyle.Information + MsgBoxStyle.OkOnly, RENVEVIAAppName)
+            MsgBox(MsgString, MsgBoxStyle.Information + MsgBoxStyle.OkOnly, AFTAppName)
         ElseIf CustomFluidObj(LST_Fluid.SelectedItem.Value).FluidReadOnly And EXE_Mode = True Then
             MsgString = "Data for this fluid cannot be changed because it is in a read-only file."
-            MsgBox(MsgString, MsgBoxStyle.Information + MsgBoxStyle.OkOnly, RENVEVIAAppName)
+            MsgBox(MsgString, MsgBoxStyle.Information + MsgBoxStyle.OkOnly, AFTAppName)
         Else
 
             ' Reloads the selected fluid from the database so the editor starts from stored data.
@@ -146,10 +146,10 @@ Friend Class FluidEditListForm
                     '2) Confirm with the user that yes there is Awk data
                     '3) If user says yes go delete all the Awk data, otherwise abort the data change process
                     If FluidHasAwkData() = True Then
-                        MsgString = "The fluid data you want to change has content that is no longer supported in " & RENVEVIAAppName & "."
+                        MsgString = "The fluid data you want to change has content that is no longer supported in " & AFTAppName & "."
                         MsgString = MsgString & " This applies to the ability to specify fluid data as a General Equation. Now only polynomial based data is accepted."
                         MsgString = MsgString & " If you proceed with changing this fluid data, the unsupported data will be deleted."
-                        Response = MsgBox(MsgString, MsgBoxStyle.Question + MsgBoxStyle.OkCancel, RENVEVIAAppName)
+                        Response = MsgBox(MsgString, MsgBoxStyle.Question + MsgBoxStyle.OkCancel, AFTAppName)
                         If Response = MsgBoxResult.Cancel Then
                             Exit Sub
                         Else
@@ -201,10 +201,10 @@ Friend Class FluidEditListForm
 
         If LST_Fluid.SelectedIndex < 0 Then
             MsgString = "No Fluid is currently selected."
-            MsgBox(MsgString, MsgBoxStyle.Information + MsgBoxStyle.OkOnly, RENVEVIAAppName)
+            MsgBox(MsgString, MsgBoxStyle.Information + MsgBoxStyle.OkOnly, AFTAppName)
         ElseIf CustomFluidObj(LST_Fluid.SelectedItem.Value).FluidReadOnly = True Then
             MsgString = "Data for this fluid cannot be changed because it is in a read-only file."
-            MsgBox(MsgString, MsgBoxStyle.Information + MsgBoxStyle.OkOnly, RENVEVIAAppName)
+            MsgBox(MsgString, MsgBoxStyle.Information + MsgBoxStyle.OkOnly, AFTAppName)
         Else
             '//If the user has modified the current fluid then save
             '//the displayed data
@@ -223,7 +223,7 @@ Friend Class FluidEditListForm
                         '//Verify that the name is not already being used
                         If GetCustomFluidIndex(.TXT_Name.Text) > 0 Then
                             MsgString = "That name is already being used for a fluid."
-                            MsgBox(MsgString, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, RENVEVIAAppName)
+                            MsgBox(MsgString, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, AFTAppName)
                             System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
                         ElseIf Len(.TXT_Name.Text) > 0 Then
                             '//Change the Fluid Name
@@ -262,18 +262,18 @@ Friend Class FluidEditListForm
         Dim MsgString As String
         If LST_Fluid.SelectedIndex < 0 Then
             MsgString = "No Fluid is currently selected."
-            MsgBox(MsgString, MsgBoxStyle.Information + MsgBoxStyle.OkOnly, RENVEVIAAppName)
+            MsgBox(MsgString, MsgBoxStyle.Information + MsgBoxStyle.OkOnly, AFTAppName)
             Exit Sub
         End If
         If CustomFluidObj(LST_Fluid.SelectedItem.Value).FluidReadOnly Then
             MsgString = "This fluid cannot be deleted because it is in a read-only file."
-            MsgBox(MsgString, MsgBoxStyle.Information + MsgBoxStyle.OkOnly, RENVEVIAAppName)
+            MsgBox(MsgString, MsgBoxStyle.Information + MsgBoxStyle.OkOnly, AFTAppName)
             Exit Sub
         End If
 
         MsgString = "Deleting Fluid '" & LST_Fluid.Text & "' will remove from the user data file"
         MsgString = MsgString & " all data on this fluid. Are sure you want to delete this fluid?"
-        Response = MsgBox(MsgString, MsgBoxStyle.Question + MsgBoxStyle.OkCancel, RENVEVIAAppName)
+        Response = MsgBox(MsgString, MsgBoxStyle.Question + MsgBoxStyle.OkCancel, AFTAppName)
         ' Only Cancel aborts; the message offers OK or Cancel.
         If Response = MsgBoxResult.Cancel Then
             With BTN_Close
@@ -323,13 +323,13 @@ Friend Class FluidEditListForm
 
         If LST_Fluid.SelectedIndex < 0 Then
             MsgString = "No Fluid is currently selected."
-            MsgBox(MsgString, MsgBoxStyle.Information + MsgBoxStyle.OkOnly, RENVEVIAAppName)
+            MsgBox(MsgString, MsgBoxStyle.Information + MsgBoxStyle.OkOnly, AFTAppName)
             Exit Sub
         End If
 
         ' Read before the refresh below, because that refresh rebinds CMB_GraphPropertyTypes and
         ' can change its selection.
-        PropertyType = CMB_GraphPropertyTypes.RENVEVIAListSelectedValue
+        PropertyType = CMB_GraphPropertyTypes.AFTListSelectedValue
 
         GraphForm = New QuickGraphForm
         With GraphForm
@@ -798,7 +798,7 @@ Friend Class FluidEditListForm
                 I <> FluidTypes.FluidAdiabaticBulkModulus _
                 Then
 
-                    .RENVEVIAListAdd(GetFluidPropertyText(I, False), I)
+                    .AFTListAdd(GetFluidPropertyText(I, False), I)
 
                 End If
             Next
@@ -806,7 +806,7 @@ Friend Class FluidEditListForm
             .BindEnd()
             ' With nothing selected, the first entry is chosen, and then the previous text is
             ' looked up.
-            If .RENVEVIAList.Count > 0 And .SelectedIndex < 0 Then
+            If .AFTList.Count > 0 And .SelectedIndex < 0 Then
                 .SelectedIndex = 0
                 If Len(CurrentText) > 0 Then Changed = CommonControls.Change_ComboBox_ListIndex(CMB_GraphPropertyTypes, CurrentText, False, False, False)
             End If
@@ -840,7 +840,7 @@ Friend Class FluidEditListForm
         Me.ForeColor = System.Drawing.SystemColors.WindowText
         ' The text is rebuilt from the application name at run time, replacing the designer text
         ' and its & access key.
-        CHK_Include.Text = "Show Fluids Provided by " & Trim(RENVEVIAAppName)
+        CHK_Include.Text = "Show Fluids Provided by " & Trim(AFTAppName)
         ' Checking the box raises CheckedChanged when the state changes, which loads the fluid
         ' list through CHK_Include_CheckedChanged.
         CHK_Include.CheckState = System.Windows.Forms.CheckState.Checked
@@ -849,7 +849,7 @@ Friend Class FluidEditListForm
         LoadPhysicalPropertyTypes()
         Load_User_Fluids()
         ' Sets one tab stop at 80 in the fluid list.
-        Dim tabstops As Integer = SetTabStopsInRENVEVIAListBox(LST_Fluid, New Integer() {80})
+        Dim tabstops As Integer = SetTabStopsInAFTListBox(LST_Fluid, New Integer() {80})
 
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
 
@@ -873,7 +873,7 @@ Friend Class FluidEditListForm
         For I = 1 To NumCustomFluids
             '//Add a fluid if it is of the USER_DB type
             If DatabaseObj(CustomFluidObj(I).DBSourceNum).DBSourceType <> 1 Or IncludeFluid Then
-                LST_Fluid.RENVEVIAListAdd(CustomFluidObj(I).FluidName, I)
+                LST_Fluid.AFTListAdd(CustomFluidObj(I).FluidName, I)
             End If
         Next
 
@@ -911,7 +911,7 @@ Friend Class FluidEditListForm
 
             System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
             ErrMsg = "Could not find fluid in database."
-            MsgBox(ErrMsg, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, RENVEVIAAppName)
+            MsgBox(ErrMsg, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, AFTAppName)
             Exit Sub
 
         End If
@@ -947,23 +947,23 @@ Friend Class FluidEditListForm
                     '//Specify the Independent variable for temperature in the appropriate units
                     Stuff = FLUID.FluidIndVarText(.IndependentVariableType, True, 0) & " (" & .TemperatureUnits & ")"
 
-                    LST_Properties.RENVEVIAListAdd("Max Temperature= " & ToSTR(.MaxTemp) & " (" & .TemperatureUnits & ")", -1)
-                    LST_Properties.RENVEVIAListAdd("Min Temperature= " & ToSTR(.MinTemp) & " (" & .TemperatureUnits & ")", -1)
-                    LST_Properties.RENVEVIAListAdd(" ", -1)
-                    LST_Properties.RENVEVIAListAdd("Molecular Weight= " & ToSTR(.MolecularWeight) & " amu", -1)
+                    LST_Properties.AFTListAdd("Max Temperature= " & ToSTR(.MaxTemp) & " (" & .TemperatureUnits & ")", -1)
+                    LST_Properties.AFTListAdd("Min Temperature= " & ToSTR(.MinTemp) & " (" & .TemperatureUnits & ")", -1)
+                    LST_Properties.AFTListAdd(" ", -1)
+                    LST_Properties.AFTListAdd("Molecular Weight= " & ToSTR(.MolecularWeight) & " amu", -1)
                     ' Z is listed only when positive, the acentric factor only when non-zero, and
                     ' Tc and Pc only when their units are set.
                     If .Z > 0 Then
-                        LST_Properties.RENVEVIAListAdd("Compressibility Factor (Z)= " & ToSTR(.Z), -1)
+                        LST_Properties.AFTListAdd("Compressibility Factor (Z)= " & ToSTR(.Z), -1)
                     End If
                     If UnitsExist(.TcUnits) Then
-                        LST_Properties.RENVEVIAListAdd("Critical Temperature (Tc)= " & ToSTR(.TC) & " " & .TcUnits, -1)
+                        LST_Properties.AFTListAdd("Critical Temperature (Tc)= " & ToSTR(.TC) & " " & .TcUnits, -1)
                     End If
                     If UnitsExist(.PcUnits) Then
-                        LST_Properties.RENVEVIAListAdd("Critical Pressure (Pc)= " & ToSTR(.PC) & " " & .PcUnits, -1)
+                        LST_Properties.AFTListAdd("Critical Pressure (Pc)= " & ToSTR(.PC) & " " & .PcUnits, -1)
                     End If
                     If .AcentricFactor <> 0 Then
-                        LST_Properties.RENVEVIAListAdd("Acentric Factor (omega)= " & ToSTR(.AcentricFactor), -1)
+                        LST_Properties.AFTListAdd("Acentric Factor (omega)= " & ToSTR(.AcentricFactor), -1)
                     End If
 
             End Select
@@ -971,9 +971,9 @@ Friend Class FluidEditListForm
 
 
 
-            LST_Properties.RENVEVIAListAdd(" ", -1)
-            LST_Properties.RENVEVIAListAdd("================================", -1)
-            LST_Properties.RENVEVIAListAdd("Dynamic Viscosity:", -1)
+            LST_Properties.AFTListAdd(" ", -1)
+            LST_Properties.AFTListAdd("================================", -1)
+            LST_Properties.AFTListAdd("Dynamic Viscosity:", -1)
 
             '//Viscosity
             Select Case .ViscosityCurveFitType
@@ -988,9 +988,9 @@ Friend Class FluidEditListForm
                     'You need interpolated column
                     Ignore1 = .InterpolatedColumn(FluidTypes.FluidViscosity)
 
-                    LST_Properties.RENVEVIAListAdd("X-Y Interpolated Data", -1)
-                    LST_Properties.RENVEVIAListAdd("Mu (" & .ViscosityUnits & ") vs. " & Stuff, -1)
-                    LST_Properties.RENVEVIAListAdd("Num" & Chr(9) & "X Data" & Chr(9) & "Y Data", -1)
+                    LST_Properties.AFTListAdd("X-Y Interpolated Data", -1)
+                    LST_Properties.AFTListAdd("Mu (" & .ViscosityUnits & ") vs. " & Stuff, -1)
+                    LST_Properties.AFTListAdd("Num" & Chr(9) & "X Data" & Chr(9) & "Y Data", -1)
                     Dim ListOfstrings As String
                     ListOfstrings = .RawDataSet.DataList(Ignore1, True, sepTypeEnum.sepTypeTab, True, False, False)
 
@@ -998,14 +998,14 @@ Friend Class FluidEditListForm
 
                 Case FLUID.curveFitTypeEnum.curvefitPolynomial
 
-                    LST_Properties.RENVEVIAListAdd("Polynomial", -1)
-                    LST_Properties.RENVEVIAListAdd("Mu (" & .ViscosityUnits & ") vs. " & Stuff, -1)
-                    LST_Properties.RENVEVIAListAdd("Mu(" & IvText & ") = a + b" & IvText & " + c" & IvText & _
+                    LST_Properties.AFTListAdd("Polynomial", -1)
+                    LST_Properties.AFTListAdd("Mu (" & .ViscosityUnits & ") vs. " & Stuff, -1)
+                    LST_Properties.AFTListAdd("Mu(" & IvText & ") = a + b" & IvText & " + c" & IvText & _
                         "^2 + d" & IvText & "^3 + e" & IvText & "^4", -1)
                     For Ignore1 = 0 To .NumViscosityCurveFitConstants - 1
                         ' Chr(97 + n) labels the constants a, b, c and so on: constant 0 is "a"
                         ' and constant 4 is "e".
-                        LST_Properties.RENVEVIAListAdd(Chr(97 + Ignore1) & "= " & Chr(9) & ToSTR(.ViscosityConstant(Ignore1)), -1)
+                        LST_Properties.AFTListAdd(Chr(97 + Ignore1) & "= " & Chr(9) & ToSTR(.ViscosityConstant(Ignore1)), -1)
                     Next Ignore1
 
             End Select
@@ -1016,18 +1016,18 @@ Friend Class FluidEditListForm
                 Case fluidPropertyEnum.fluidPropertyTemperature, fluidPropertyEnum.fluidPropertyPressure
 
                     '//Thermal conductivity
-                    LST_Properties.RENVEVIAListAdd(" ", -1)
-                    LST_Properties.RENVEVIAListAdd("================================", -1)
-                    LST_Properties.RENVEVIAListAdd("Thermal Conductivity:", -1)
+                    LST_Properties.AFTListAdd(" ", -1)
+                    LST_Properties.AFTListAdd("================================", -1)
+                    LST_Properties.AFTListAdd("Thermal Conductivity:", -1)
                     Select Case .ThermalConductivityCurveFitType
 
                         Case FLUID.curveFitTypeEnum.curvefitDataset
 
                             Ignore1 = .InterpolatedColumn(FluidTypes.FluidConductivity)
 
-                            LST_Properties.RENVEVIAListAdd("X-Y Interpolated Data", -1)
-                            LST_Properties.RENVEVIAListAdd("kt (" & .ThermalConductivityUnits & ") vs. " & Stuff, -1)
-                            LST_Properties.RENVEVIAListAdd("Num" & Chr(9) & "X Data" & Chr(9) & "Y Data", -1)
+                            LST_Properties.AFTListAdd("X-Y Interpolated Data", -1)
+                            LST_Properties.AFTListAdd("kt (" & .ThermalConductivityUnits & ") vs. " & Stuff, -1)
+                            LST_Properties.AFTListAdd("Num" & Chr(9) & "X Data" & Chr(9) & "Y Data", -1)
 
                             Dim ListOfstrings As String
                             ListOfstrings = .RawDataSet.DataList(Ignore1, True, sepTypeEnum.sepTypeTab, True, False, False)
@@ -1038,31 +1038,31 @@ Friend Class FluidEditListForm
                             ' When all five constants, 0 to 4, are zero, "No data" is listed
                             ' instead of the formula.
                             If Not AllTextConstantsZero(fluidPropertyTypeEnum.fluidPropertyConductivity, 0, 4) Then
-                                LST_Properties.RENVEVIAListAdd("Polynomial", -1)
-                                LST_Properties.RENVEVIAListAdd("kt (" & .ThermalConductivityUnits & ") vs. " & Stuff, -1)
-                                LST_Properties.RENVEVIAListAdd("kt(" & IvText & ") = a + b" & IvText & " + c" & IvText & _
+                                LST_Properties.AFTListAdd("Polynomial", -1)
+                                LST_Properties.AFTListAdd("kt (" & .ThermalConductivityUnits & ") vs. " & Stuff, -1)
+                                LST_Properties.AFTListAdd("kt(" & IvText & ") = a + b" & IvText & " + c" & IvText & _
                                     "^2 + d" & IvText & "^3 + e" & IvText & "^4", -1)
                                 For Ignore1 = 0 To .NumThermalConductivityCurveFitConstants - 1
-                                    LST_Properties.RENVEVIAListAdd(Chr(97 + Ignore1) & "= " & Chr(9) & ToSTR(.ThermalConductivityConstant(Ignore1)), -1)
+                                    LST_Properties.AFTListAdd(Chr(97 + Ignore1) & "= " & Chr(9) & ToSTR(.ThermalConductivityConstant(Ignore1)), -1)
                                 Next Ignore1
                             Else
-                                LST_Properties.RENVEVIAListAdd("No data", -1)
+                                LST_Properties.AFTListAdd("No data", -1)
                             End If
 
 
                     End Select
-                    LST_Properties.RENVEVIAListAdd(" ", -1)
-                    LST_Properties.RENVEVIAListAdd("================================", -1)
-                    LST_Properties.RENVEVIAListAdd("Specific Heat:", -1)
+                    LST_Properties.AFTListAdd(" ", -1)
+                    LST_Properties.AFTListAdd("================================", -1)
+                    LST_Properties.AFTListAdd("Specific Heat:", -1)
                     Select Case .SpecificHeatCurveFitType
                         Case FLUID.curveFitTypeEnum.curvefitDataset
 
                             '//Spec heat
                             Ignore1 = .InterpolatedColumn(FluidTypes.FluidSpecificHeat)
 
-                            LST_Properties.RENVEVIAListAdd("X-Y Interpolated Data", -1)
-                            LST_Properties.RENVEVIAListAdd("Cp (" & .SpecificHeatUnits & ") vs. " & Stuff, -1)
-                            LST_Properties.RENVEVIAListAdd("Num" & Chr(9) & "X Data" & Chr(9) & "Y Data", -1)
+                            LST_Properties.AFTListAdd("X-Y Interpolated Data", -1)
+                            LST_Properties.AFTListAdd("Cp (" & .SpecificHeatUnits & ") vs. " & Stuff, -1)
+                            LST_Properties.AFTListAdd("Num" & Chr(9) & "X Data" & Chr(9) & "Y Data", -1)
 
                             Dim ListOfstrings As String
                             ListOfstrings = .RawDataSet.DataList(Ignore1, True, sepTypeEnum.sepTypeTab, True, False, False)
@@ -1071,94 +1071,94 @@ Friend Class FluidEditListForm
 
                         Case FLUID.curveFitTypeEnum.curvefitPolynomial
                             If Not AllTextConstantsZero(fluidPropertyTypeEnum.fluidPropertySpecificHeat, 0, 4) Then
-                                LST_Properties.RENVEVIAListAdd("Polynomial", -1)
-                                LST_Properties.RENVEVIAListAdd("Cp (" & .SpecificHeatUnits & ") vs. " & Stuff, -1)
-                                LST_Properties.RENVEVIAListAdd("Cp(" & IvText & ") = a + b" & IvText & " + c" & IvText & _
+                                LST_Properties.AFTListAdd("Polynomial", -1)
+                                LST_Properties.AFTListAdd("Cp (" & .SpecificHeatUnits & ") vs. " & Stuff, -1)
+                                LST_Properties.AFTListAdd("Cp(" & IvText & ") = a + b" & IvText & " + c" & IvText & _
                                     "^2 + d" & IvText & "^3 + e" & IvText & "^4", -1)
                                 For Ignore1 = 0 To .NumSpecificHeatCurveFitConstants - 1
-                                    LST_Properties.RENVEVIAListAdd(Chr(97 + Ignore1) & "= " & Chr(9) & ToSTR(.SpecificHeatConstant(Ignore1)), -1)
+                                    LST_Properties.AFTListAdd(Chr(97 + Ignore1) & "= " & Chr(9) & ToSTR(.SpecificHeatConstant(Ignore1)), -1)
                                 Next Ignore1
                             Else
-                                LST_Properties.RENVEVIAListAdd("No data", -1)
+                                LST_Properties.AFTListAdd("No data", -1)
                             End If
 
                     End Select
 
 
                     '//Enthalpy
-                    LST_Properties.RENVEVIAListAdd(" ", -1)
-                    LST_Properties.RENVEVIAListAdd("================================", -1)
-                    LST_Properties.RENVEVIAListAdd("Enthalpy:", -1)
+                    LST_Properties.AFTListAdd(" ", -1)
+                    LST_Properties.AFTListAdd("================================", -1)
+                    LST_Properties.AFTListAdd("Enthalpy:", -1)
 
                     ' A value at or below -10^30 means no reference enthalpy is set, and the
                     ' reference lines are left out.
                     If .RefEnthalpy > -10 ^ 30 Then
-                        LST_Properties.RENVEVIAListAdd("Reference Enthalpy " & ToSTR(.RefEnthalpy) & " " & .RefEnthalpyUnits, -1)
-                        LST_Properties.RENVEVIAListAdd("at Reference Temperature " & ToSTR(.RefTemp) & " " & .TemperatureUnits, -1)
+                        LST_Properties.AFTListAdd("Reference Enthalpy " & ToSTR(.RefEnthalpy) & " " & .RefEnthalpyUnits, -1)
+                        LST_Properties.AFTListAdd("at Reference Temperature " & ToSTR(.RefTemp) & " " & .TemperatureUnits, -1)
                     End If
-                    LST_Properties.RENVEVIAListAdd(" ", -1)
-                    LST_Properties.RENVEVIAListAdd("h (" & .EnthalpyUnits & ") vs. Temperature (" & .TemperatureUnits & ")", -1)
+                    LST_Properties.AFTListAdd(" ", -1)
+                    LST_Properties.AFTListAdd("h (" & .EnthalpyUnits & ") vs. Temperature (" & .TemperatureUnits & ")", -1)
                     '//Enthalpy curves...
                     Select Case .EnthalpyCurveFitType
                         Case FLUID.curveFitTypeEnum.curvefitPolynomial
-                            LST_Properties.RENVEVIAListAdd("h(P,T) = a + bT + cT^2 + dT^3 + eT^4", -1)
+                            LST_Properties.AFTListAdd("h(P,T) = a + bT + cT^2 + dT^3 + eT^4", -1)
                             For DensNum = 0 To .NumPressure_EnthalpyCurves - 1
-                                LST_Properties.RENVEVIAListAdd("at P= " & ToSTR(.EnthalpyTablePressurePoint(DensNum)) & " " & .Pressure_EnthalpyUnits, -1)
+                                LST_Properties.AFTListAdd("at P= " & ToSTR(.EnthalpyTablePressurePoint(DensNum)) & " " & .Pressure_EnthalpyUnits, -1)
                                 For Ignore1 = 0 To .NumEnthalpyCurveFitConstants - 1
-                                    LST_Properties.RENVEVIAListAdd(Chr(97 + Ignore1) & "= " & Chr(9) & ToSTR(.EnthalpyConstant(DensNum, Ignore1)), -1)
+                                    LST_Properties.AFTListAdd(Chr(97 + Ignore1) & "= " & Chr(9) & ToSTR(.EnthalpyConstant(DensNum, Ignore1)), -1)
                                 Next Ignore1
 
                                 ' The combo value is 100 plus the curve number, which
                                 ' BTN_Graph_Click maps back to the EnthalpyConstant row. Only
                                 ' polynomial curves get a graph entry.
-                                CMB_GraphPropertyTypes.RENVEVIAListAdd("Enthalpy at " & ToSTR(.EnthalpyTablePressurePoint(DensNum)) & " " & .Pressure_EnthalpyUnits, 100 + DensNum)
+                                CMB_GraphPropertyTypes.AFTListAdd("Enthalpy at " & ToSTR(.EnthalpyTablePressurePoint(DensNum)) & " " & .Pressure_EnthalpyUnits, 100 + DensNum)
                             Next DensNum
                         Case FLUID.curveFitTypeEnum.curvefitDataset
                             '//Nothing to print...raw data set is summarized by temperatures, so there is nothing
                             '//much to summarize in terms of temp / enthalpy data pairs.
                             For DensNum = 0 To .NumPressure_EnthalpyCurves - 1
-                                LST_Properties.RENVEVIAListAdd("at P= " & ToSTR(.EnthalpyTablePressurePoint(DensNum)) & " " & .Pressure_EnthalpyUnits, -1)
+                                LST_Properties.AFTListAdd("at P= " & ToSTR(.EnthalpyTablePressurePoint(DensNum)) & " " & .Pressure_EnthalpyUnits, -1)
                             Next DensNum
 
                     End Select
 
                     '//Density
-                    LST_Properties.RENVEVIAListAdd(" ", -1)
-                    LST_Properties.RENVEVIAListAdd("================================", -1)
-                    LST_Properties.RENVEVIAListAdd("Density Table:", -1)
+                    LST_Properties.AFTListAdd(" ", -1)
+                    LST_Properties.AFTListAdd("================================", -1)
+                    LST_Properties.AFTListAdd("Density Table:", -1)
 
                     ' The density table is shown only when its units are set and at least one
                     ' pressure curve exists.
                     If UnitsExist(.DensityTableUnits) And .NumPressure_DensityCurves > 0 Then
-                        LST_Properties.RENVEVIAListAdd(" ", -1)
-                        LST_Properties.RENVEVIAListAdd("Rho (" & .DensityTableUnits & ") vs. Temperature (" & .TemperatureUnits & ")", -1)
+                        LST_Properties.AFTListAdd(" ", -1)
+                        LST_Properties.AFTListAdd("Rho (" & .DensityTableUnits & ") vs. Temperature (" & .TemperatureUnits & ")", -1)
 
 
                         '//Density curves...
                         Select Case .DensityTableCurveFitType
                             Case FLUID.curveFitTypeEnum.curvefitPolynomial
-                                LST_Properties.RENVEVIAListAdd("Rho(P,T) = a + bT + cT^2 + dT^3 + eT^4", -1)
+                                LST_Properties.AFTListAdd("Rho(P,T) = a + bT + cT^2 + dT^3 + eT^4", -1)
                                 For DensNum = 0 To .NumPressure_DensityCurves - 1
-                                    LST_Properties.RENVEVIAListAdd("at P= " & ToSTR(.DensityPressurePoint(DensNum)) & " " & .Pressure_DensityUnits, -1)
+                                    LST_Properties.AFTListAdd("at P= " & ToSTR(.DensityPressurePoint(DensNum)) & " " & .Pressure_DensityUnits, -1)
                                     For Ignore1 = 0 To .NumDensityTableCurveFitConstants - 1
-                                        LST_Properties.RENVEVIAListAdd(Chr(97 + Ignore1) & "= " & Chr(9) & ToSTR(.DensityTableConstant(DensNum, Ignore1)), -1)
+                                        LST_Properties.AFTListAdd(Chr(97 + Ignore1) & "= " & Chr(9) & ToSTR(.DensityTableConstant(DensNum, Ignore1)), -1)
                                     Next Ignore1
                                     ' The combo value is 200 plus the curve number, which
                                     ' BTN_Graph_Click maps back to the DensityTableConstant row.
-                                    CMB_GraphPropertyTypes.RENVEVIAListAdd("Density at " & ToSTR(.DensityTablePressurePoint(DensNum)) & " " & .Pressure_DensityUnits, 200 + DensNum)
+                                    CMB_GraphPropertyTypes.AFTListAdd("Density at " & ToSTR(.DensityTablePressurePoint(DensNum)) & " " & .Pressure_DensityUnits, 200 + DensNum)
                                 Next DensNum
                             Case FLUID.curveFitTypeEnum.curvefitDataset
 
 
                                 For DensNum = 0 To .NumPressure_DensityCurves - 1
-                                    LST_Properties.RENVEVIAListAdd("at P= " & ToSTR(.DensityPressurePoint(DensNum)) & " " & .Pressure_DensityUnits, -1)
+                                    LST_Properties.AFTListAdd("at P= " & ToSTR(.DensityPressurePoint(DensNum)) & " " & .Pressure_DensityUnits, -1)
 
                                 Next DensNum
 
                         End Select
 
                     Else
-                        LST_Properties.RENVEVIAListAdd("  No Density Data Defined", -1)
+                        LST_Properties.AFTListAdd("  No Density Data Defined", -1)
                     End If
 
             End Select

@@ -396,7 +396,7 @@ Module Fluid_Mod
     ''' matches. Pipe-specific indices are tried before the shared list, so a variable-property pipe
     ''' resolves to its own entry even when another entry has the same name and type.
     ''' </summary>
-    Friend Function FindProjectFluidIndex(ByRef LocalUDT As SystemProperties, ByRef FluidName As String, ByRef FluidType As Integer, Optional ByRef PipeIndex As Integer = 0, Optional FormPipeObj As Pipe_Cls = Nothing) As Integer
+    Friend Function FindProjectFluidIndex(ByRef LocalUDT As SystemProperties, ByRef FluidName As String, ByRef FluidType As Integer, Optional ByRef PipeIndex As Integer = 0, Optional FormPipeObj As CPipe = Nothing) As Integer
 
         If EXE_Mode = True Then On Error Resume Next
 

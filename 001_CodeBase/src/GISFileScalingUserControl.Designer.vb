@@ -47,9 +47,9 @@ Partial Class GISFileScalingUserControl
         Me.LabelCurrentShape = New System.Windows.Forms.Label()
         Me.LabelCurrentShapeText = New System.Windows.Forms.Label()
         Me.Commit = New System.Windows.Forms.Button()
-        Me.RENVEVIAComboBoxCurrentPart = New CodeBase.RENVEVIAComboBox()
-        Me.RENVEVIAComboBoxCurrentPoint = New CodeBase.RENVEVIAComboBox()
-        Me.RENVEVIAComboBoxCurrentShape = New CodeBase.RENVEVIAComboBox()
+        Me.RENVEVIAComboBoxCurrentPart = New CodeBase.AFTComboBox()
+        Me.RENVEVIAComboBoxCurrentPoint = New CodeBase.AFTComboBox()
+        Me.RENVEVIAComboBoxCurrentShape = New CodeBase.AFTComboBox()
         Me.RENVEVIAComboBoxSelectedUnits = New CodeBase.RENVEVIAUnitComboBox()
         Me.CancelButton = New System.Windows.Forms.Button()
         Me.GroupBox1.SuspendLayout()
@@ -388,9 +388,9 @@ Partial Class GISFileScalingUserControl
     Friend WithEvents LabelCurrentPartText As Label
     Friend WithEvents LabelCurrentShape As Label
     Friend WithEvents LabelCurrentShapeText As Label
-    Friend WithEvents RENVEVIAComboBoxCurrentShape As RENVEVIAComboBox
-    Friend WithEvents RENVEVIAComboBoxCurrentPoint As RENVEVIAComboBox
-    Friend WithEvents RENVEVIAComboBoxCurrentPart As RENVEVIAComboBox
+    Friend WithEvents RENVEVIAComboBoxCurrentShape As AFTComboBox
+    Friend WithEvents RENVEVIAComboBoxCurrentPoint As AFTComboBox
+    Friend WithEvents RENVEVIAComboBoxCurrentPart As AFTComboBox
     Friend WithEvents RENVEVIAComboBoxSelectedUnits As RENVEVIAUnitComboBox
     Friend WithEvents Commit As Button
     Friend WithEvents CancelButton As Button

@@ -94,7 +94,7 @@ Friend Class GISFileScalingUserControl
             ShapeLabel = ShapeName
             ' Dictionary.Add throws if two shapes share an index.
             ShapeNames.Add(ShapeData.GetShapeIndex, ShapeName)
-            RENVEVIAComboBoxCurrentShape.RENVEVIAListAdd(ShapeLabel, ShapeData.GetShapeIndex)
+            RENVEVIAComboBoxCurrentShape.AFTListAdd(ShapeLabel, ShapeData.GetShapeIndex)
         Next
 
         ' Enabled before BindEnd so that selecting shape 0 cascades through the part and point
@@ -123,7 +123,7 @@ Friend Class GISFileScalingUserControl
                 PartPtr = KVP.Key
                 PartData = KVP.Value
 
-                RENVEVIAComboBoxCurrentPart.RENVEVIAListAdd(PartPtr, PartPtr)
+                RENVEVIAComboBoxCurrentPart.AFTListAdd(PartPtr, PartPtr)
 
             Next
 
@@ -140,7 +140,7 @@ Friend Class GISFileScalingUserControl
             RENVEVIAComboBoxCurrentPoint.BindStart()
             PartData = _ShapeData.Item(RENVEVIAComboBoxCurrentShape.SelectedIndex).GetParts.Item(RENVEVIAComboBoxCurrentPart.SelectedValue)
             For Each Point In PartData
-                RENVEVIAComboBoxCurrentPoint.RENVEVIAListAdd(Point.GetpointNumber, Point.GetpointNumber)
+                RENVEVIAComboBoxCurrentPoint.AFTListAdd(Point.GetpointNumber, Point.GetpointNumber)
             Next
 
             RENVEVIAComboBoxCurrentPoint.BindEnd()

@@ -511,7 +511,7 @@ Module GRAPHICS
                 If gra.ShowProperties(C1.Win.C1Chart.DesignerDialogEnum.PopupMenu) = Windows.Forms.DialogResult.OK Then
                 End If
             Catch ex2 As Exception
-                MsgBox("There was a problem opening the Detailed Graph Formatting Form", , RENVEVIAAppName)
+                MsgBox("There was a problem opening the Detailed Graph Formatting Form", , AFTAppName)
             End Try
         End Try
     End Sub
@@ -797,7 +797,7 @@ Module GRAPHICS
             For JI = 1 To LI
                 Dim PointValue As String = ToSTR(YOverlayData(JI, II))
                 ' Any NaN text becomes an empty cell; the match is case-insensitive.
-                If ToUpperRENVEVIA(PointValue) = "NAN" Then PointValue = ""
+                If ToUpperAFT(PointValue) = "NAN" Then PointValue = ""
                 If DataExists Then
                     If JI > 1 Then
                         Output.Append(Separator & PointValue)
@@ -1033,7 +1033,7 @@ Module GRAPHICS
                     If RepeatPass = 0 Then LineCount = -1
                     If (VisualOutput.ShowUnits = True) And (colRow > 0) Then
 
-                        Params = ToUpperRENVEVIA(LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Pipe Units", "", "", "", ""))
+                        Params = ToUpperAFT(LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Pipe Units", "", "", "", ""))
                         .PIC_Legend.AddText(Params, VisualOutput.LegendFont, True, ContentAlignment.MiddleCenter, _
                             Color.Black, Color.Empty, HeaderMargin)
                         For RowIndex = 1 To VisualOutput.NumPipeParams(VRImage)
@@ -1099,7 +1099,7 @@ Module GRAPHICS
                     'add the junction units names
                     If (VisualOutput.ShowUnits = True) And (wRow > 0) Then
 
-                        Params = ToUpperRENVEVIA(LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Junction Units", "", "", "", ""))
+                        Params = ToUpperAFT(LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Junction Units", "", "", "", ""))
                         .PIC_Legend.AddText(Params, VisualOutput.LegendFont, True, ContentAlignment.MiddleCenter, _
                             Color.Black, Color.Empty, HeaderMargin)
                         For RowIndex = 1 To VisualOutput.NumJctParams(VRImage)
@@ -1144,7 +1144,7 @@ Module GRAPHICS
                     ' when the current image has at least one band.
                     If VisualOutput.VRColorMaps(VRImage) > 0 And GetBit(3, VisualOutput.VRColorMapOptions) Then
 
-                        Params = ToUpperRENVEVIA(LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Colors", "", "", "", ""))
+                        Params = ToUpperAFT(LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Colors", "", "", "", ""))
                         .PIC_Legend.AddText(Params, VisualOutput.LegendFont, True, ContentAlignment.MiddleCenter, _
                             Color.Black, Color.Empty, HeaderMargin)
                         If VRImage <= 1 Then
@@ -1565,8 +1565,8 @@ Module GRAPHICS
 
         Dim SI As Integer, Str1 As String, PipeCount As Integer, JctCount As Integer
         Dim SelectionSet As GoObject()
-        Dim VRPipe As RENVEVIADiagramPipe, JctVR As RENVEVIADiagramJunction
-        Dim JOpt As Boolean, VRAnnotation As RENVEVIADiagramAnnotation, VRAnnotationLine As RENVEVIADiagramAnnotationLine
+        Dim VRPipe As AFTDiagramPipe, JctVR As RENVEVIADiagramJunction
+        Dim JOpt As Boolean, VRAnnotation As AFTDiagramAnnotation, VRAnnotationLine As RENVEVIADiagramAnnotationLine
 
 
         If EXE_Mode Then On Error Resume Next
@@ -1636,7 +1636,7 @@ Module GRAPHICS
             Str1 = Str1 & " do not allow creating draggable text for this many objects. Therefore"
             Str1 = Str1 & " the first " & ToSTR(VisualOutput.MaxVRImages) & " pipes then junctions will be draggable"
             Str1 = Str1 & " and the rest will be fixed."
-            MsgBox(Str1, MsgBoxStyle.Information, RENVEVIAAppName)
+            MsgBox(Str1, MsgBoxStyle.Information, AFTAppName)
             Windows.Forms.Cursor.Current = Windows.Forms.Cursors.WaitCursor
         End If
 
@@ -1696,18 +1696,18 @@ Module GRAPHICS
 
         'Draw junctions and links to represent the water system in VR
         For Each Obj_Renamed As Object In FORMWorkspace.DiagramWS.Document
-            If TypeOf Obj_Renamed Is RENVEVIADiagramPipe Then
-                VRPipe = CType(CType(Obj_Renamed, RENVEVIADiagramPipe).Copy(), RENVEVIADiagramPipe)
-                Dim HJColor As Color = CType(Obj_Renamed, RENVEVIADiagramPipe).RENVEVIAPipe.WkspLinkPipeColor
+            If TypeOf Obj_Renamed Is AFTDiagramPipe Then
+                VRPipe = CType(CType(Obj_Renamed, AFTDiagramPipe).Copy(), AFTDiagramPipe)
+                Dim HJColor As Color = CType(Obj_Renamed, AFTDiagramPipe).RENVEVIAPipe.WkspLinkPipeColor
 
                 ' The report copy gets its own CPipe carrying only the index, so changes to it do
                 ' not reach the workspace pipe. The workspace pipe keeps a reference to its copy
                 ' in VRObject.
                 VRPipe.RENVEVIAPipe = New CPipe
-                VRPipe.RENVEVIAPipe.PipeIndex = CType(Obj_Renamed, RENVEVIADiagramPipe).RENVEVIAPipe.PipeIndex
+                VRPipe.RENVEVIAPipe.PipeIndex = CType(Obj_Renamed, AFTDiagramPipe).RENVEVIAPipe.PipeIndex
                 VRPipe.RealLink.Movable = False
                 VRPipe.RealLink.Selectable = False
-                CType(Obj_Renamed, RENVEVIADiagramPipe).RENVEVIAPipe.VRObject = VRPipe
+                CType(Obj_Renamed, AFTDiagramPipe).RENVEVIAPipe.VRObject = VRPipe
                 ' Without colouring (bit 1 off) or with no bands, the pipe keeps its pen colour,
                 ' and a link pipe colour overrides that. With colouring, a result equal to the
                 ' workspace pipe colour means no band matched, and the pen colour is kept.
@@ -1722,7 +1722,7 @@ Module GRAPHICS
                     End If
                 Else
                     Dim ColormapColor As Color
-                    ColormapColor = GetColorMapColor(CType(Obj_Renamed, RENVEVIADiagramPipe).RENVEVIAPipe.PipeIndex, TimeStep)
+                    ColormapColor = GetColorMapColor(CType(Obj_Renamed, AFTDiagramPipe).RENVEVIAPipe.PipeIndex, TimeStep)
                     If ColormapColor = WorkspacePref.PipeColor Then
                         If Not VRPipe.PenColor = WorkspacePref.PipeColor Then
                             VRPipe.ColorMapColor = VRPipe.PenColor
@@ -1733,7 +1733,7 @@ Module GRAPHICS
                         VRPipe.ColorMapColor = ColormapColor
                     End If
                 End If
-                Dim TempPipe As CPipe = CType(Obj_Renamed, RENVEVIADiagramPipe).RENVEVIAPipe
+                Dim TempPipe As CPipe = CType(Obj_Renamed, AFTDiagramPipe).RENVEVIAPipe
                 If TempPipe.ShowOnWorkspace = 5 Then
                     ' Closed pipes (ModelStatus 1, 3 or 4) shown with ShowOnWorkspace 5 get width
                     ' 2 and the closed pipe dash style when closed symbols are on; all others are
@@ -1772,19 +1772,19 @@ Module GRAPHICS
 
                 FORMVisual.DiagramVR.Document.Add(JctVR)
             End If
-            If TypeOf Obj_Renamed Is RENVEVIADiagramAnnotation Then
+            If TypeOf Obj_Renamed Is AFTDiagramAnnotation Then
 
-                VRAnnotation = CType(CType(Obj_Renamed, RENVEVIADiagramAnnotation).Copy(), RENVEVIADiagramAnnotation)
+                VRAnnotation = CType(CType(Obj_Renamed, AFTDiagramAnnotation).Copy(), AFTDiagramAnnotation)
                 ' The annotation's data object is shared with the workspace; only the shapes are
                 ' copied. The line copy is assigned before both are added, so the annotation
                 ' points at the line in this document.
-                VRAnnotation.RENVEVIAAnnotation = CType(Obj_Renamed, RENVEVIADiagramAnnotation).RENVEVIAAnnotation
+                VRAnnotation.RENVEVIAAnnotation = CType(Obj_Renamed, AFTDiagramAnnotation).RENVEVIAAnnotation
                 VRAnnotationLine = CType(VRAnnotation.Line.Copy(), RENVEVIADiagramAnnotationLine)
                 VRAnnotation.Line = VRAnnotationLine
                 VRAnnotation.Selectable = True
                 VRAnnotation.Line.Selectable = True
 
-                CType(Obj_Renamed, RENVEVIADiagramAnnotation).RENVEVIAAnnotation.VRObject = VRAnnotation
+                CType(Obj_Renamed, AFTDiagramAnnotation).RENVEVIAAnnotation.VRObject = VRAnnotation
                 FORMVisual.DiagramVR.Document.Add(VRAnnotation)
                 FORMVisual.DiagramVR.Document.Add(VRAnnotationLine)
             End If
@@ -1923,7 +1923,7 @@ Module GRAPHICS
                             ElseIf (Not JctOutputParams(JctParamIndex).UsesUnits) And JctParam(JctIndex) > GetSpecialOutputFlags(0, True) Then
                                 JctString(NumberOfLines) = JctString(NumberOfLines) & FormattedNumber(JctParam(JctIndex), JctParam(JctIndex), JctParam(JctIndex), VisualOutput.Digits)
                             Else
-                                JctString(NumberOfLines) = JctString(NumberOfLines) & ToLowerRENVEVIA(GetSpecialOutputTextNA())
+                                JctString(NumberOfLines) = JctString(NumberOfLines) & ToLowerAFT(GetSpecialOutputTextNA())
                             End If
 
                         End If
@@ -1975,9 +1975,9 @@ Module GRAPHICS
                         ElseIf (Not InputSuccess) And (JctParam(JctIndex) > GetSpecialOutputFlags(0, True)) Then
                             JctString(NumberOfLines) = JctString(NumberOfLines) & FormattedNumber(JctParam(JctIndex), JctParam(JctIndex), JctParam(JctIndex), VisualOutput.Digits)
                         ElseIf JctObj(JctIndex).SolutionStatus <> 0 Then
-                            JctString(NumberOfLines) = JctString(NumberOfLines) & ToLowerRENVEVIA(LanguageObj.GetLangString(LangGroupEnum.langgroupJCT_STATUS, "No Solution", "", "", "", ""))
+                            JctString(NumberOfLines) = JctString(NumberOfLines) & ToLowerAFT(LanguageObj.GetLangString(LangGroupEnum.langgroupJCT_STATUS, "No Solution", "", "", "", ""))
                         Else
-                            JctString(NumberOfLines) = JctString(NumberOfLines) & ToLowerRENVEVIA(GetSpecialOutputTextNA())
+                            JctString(NumberOfLines) = JctString(NumberOfLines) & ToLowerAFT(GetSpecialOutputTextNA())
                         End If
 
 
@@ -2082,7 +2082,7 @@ Module GRAPHICS
                             ElseIf (Not PipeOutputParams(ParamIndex).UsesUnits) And NewPipeInputs(PipeIndex) > GetSpecialOutputFlags(0, True) Then
                                 PipeString(NumberOfLines) = PipeString(NumberOfLines) & FormattedNumber(NewPipeInputs(PipeIndex), NewPipeInputs(PipeIndex), NewPipeInputs(PipeIndex), VisualOutput.Digits)
                             Else
-                                PipeString(NumberOfLines) = PipeString(NumberOfLines) & ToLowerRENVEVIA(GetSpecialOutputTextNA())
+                                PipeString(NumberOfLines) = PipeString(NumberOfLines) & ToLowerAFT(GetSpecialOutputTextNA())
                             End If
                         End If
                     End If
@@ -2161,7 +2161,7 @@ Module GRAPHICS
                         ElseIf (Not InputSuccess) And (NewPipeInputs(PipeIndex) > GetSpecialOutputFlags(0, True)) Then
                             PipeString(NumberOfLines) = PipeString(NumberOfLines) & FormattedNumber(NewPipeInputs(PipeIndex), NewPipeInputs(PipeIndex), NewPipeInputs(PipeIndex), VisualOutput.Digits)
                         Else
-                            PipeString(NumberOfLines) = PipeString(NumberOfLines) & ToLowerRENVEVIA(GetSpecialOutputTextNA())
+                            PipeString(NumberOfLines) = PipeString(NumberOfLines) & ToLowerAFT(GetSpecialOutputTextNA())
                         End If
                     End If
                 Next FracIndex
@@ -2757,7 +2757,7 @@ Module GRAPHICS
         ElseIf AnnotationMgr(AnnotationIndex).OwnerForm = AnnotationOwnerEnum.ownerWorkspace Then
             TempStr = "This annotation cannot be deleted on the Visual Report because it is a Workspace annotation."
             TempStr = TempStr & " You can only delete this annotation on the Workspace."
-            MsgBox(TempStr, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+            MsgBox(TempStr, MsgBoxStyle.Exclamation, AFTAppName)
         End If
 
     End Sub

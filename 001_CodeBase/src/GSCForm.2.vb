@@ -11,9 +11,9 @@ Partial Friend Class GSCForm
     Public WithEvents BTN_MoveGoal_Down As System.Windows.Forms.Button
     Public WithEvents BTN_MoveGoal_Up As System.Windows.Forms.Button
     Public WithEvents LBL_BetaInitial As System.Windows.Forms.Label
-    Public WithEvents CMB_GoalSeekingMethod As RENVEVIAComboBox
+    Public WithEvents CMB_GoalSeekingMethod As AFTComboBox
     Public WithEvents LBL_GoalSeekingMethod As System.Windows.Forms.Label
-    Public WithEvents CMB_SearchMethod As RENVEVIAComboBox
+    Public WithEvents CMB_SearchMethod As AFTComboBox
     Public WithEvents LBL_SearchMethod As System.Windows.Forms.Label
     Public WithEvents TXT_BetaInitial As System.Windows.Forms.TextBox
 
@@ -38,7 +38,7 @@ Partial Friend Class GSCForm
 		S = "Setting current window solution control preferences as the default will erase all previous user default settings."
 		S = S & " Are you sure you want to change the user defaults?"
 		
-		RetVal = MsgBox(S, MsgBoxStyle.YesNo + MsgBoxStyle.Question, RENVEVIAAppName)
+		RetVal = MsgBox(S, MsgBoxStyle.YesNo + MsgBoxStyle.Question, AFTAppName)
 		
 		If RetVal = MsgBoxResult.No Then Exit Sub
 		
@@ -244,7 +244,7 @@ Partial Friend Class GSCForm
 		With GRD_Goals
 			If .Rows > 1 Then
 				MsgStr = "Delete all goals?"
-				response = MsgBox(MsgStr, MsgBoxStyle.OKCancel + MsgBoxStyle.Question, RENVEVIAAppName)
+				response = MsgBox(MsgStr, MsgBoxStyle.OKCancel + MsgBoxStyle.Question, AFTAppName)
 				If response = MsgBoxResult.Ok Then
 					' Rows = 1 keeps only the header row.
 					.Rows = 1
@@ -266,7 +266,7 @@ Partial Friend Class GSCForm
 		With GRD_Variables
 			If .Rows > 1 Then
 				MsgStr = "Delete all variables?"
-				response = MsgBox(MsgStr, MsgBoxStyle.OKCancel + MsgBoxStyle.Question, RENVEVIAAppName)
+				response = MsgBox(MsgStr, MsgBoxStyle.OKCancel + MsgBoxStyle.Question, AFTAppName)
 				If response = MsgBoxResult.Ok Then
 					.Rows = 1
 				End If
@@ -281,7 +281,7 @@ Partial Friend Class GSCForm
 			' With one variable or none left, the goal seeking method falls back to item 0. This
 			' runs even if the deletion was cancelled.
 			If .Rows <= 2 Then
-				CMB_GoalSeekingMethod.RENVEVIAListSetSelectedItem(0, True)
+				CMB_GoalSeekingMethod.AFTListSetSelectedItem(0, True)
 			End If
 		End With
 	End Sub
@@ -294,7 +294,7 @@ Partial Friend Class GSCForm
 			' Row 0 is the header, so only rows 1 and up can be deleted.
 			If .Row > 0 Then
 				MsgStr = "Delete Row " & ToSTR(.Row) & "?"
-				response = MsgBox(MsgStr, MsgBoxStyle.OKCancel + MsgBoxStyle.Question, RENVEVIAAppName)
+				response = MsgBox(MsgStr, MsgBoxStyle.OKCancel + MsgBoxStyle.Question, AFTAppName)
 				If response = MsgBoxResult.Ok Then
 					.RemoveItem(.Row)
 					' Renumber the remaining rows after a removal.
@@ -302,7 +302,7 @@ Partial Friend Class GSCForm
 				End If
 			Else
 				MsgStr = "No row is selected for deletion."
-				MsgBox(MsgStr, MsgBoxStyle.Information, RENVEVIAAppName)
+				MsgBox(MsgStr, MsgBoxStyle.Information, AFTAppName)
 			End If
 			
 			If .Rows >= 2 Then
@@ -320,14 +320,14 @@ Partial Friend Class GSCForm
 		With GRD_Variables
 			If .Row > 0 Then
 				MsgStr = "Delete Row " & ToSTR(.Row) & "?"
-				response = MsgBox(MsgStr, MsgBoxStyle.OKCancel + MsgBoxStyle.Question, RENVEVIAAppName)
+				response = MsgBox(MsgStr, MsgBoxStyle.OKCancel + MsgBoxStyle.Question, AFTAppName)
 				If response = MsgBoxResult.Ok Then
 					.RemoveItem(.Row)
 					Call ResetGridIndices(GRD_Variables)
 				End If
 			Else
 				MsgStr = "No row is selected for deletion."
-				MsgBox(MsgStr, MsgBoxStyle.Information, RENVEVIAAppName)
+				MsgBox(MsgStr, MsgBoxStyle.Information, AFTAppName)
 			End If
 			
 			If .Rows >= 2 Then
@@ -337,7 +337,7 @@ Partial Friend Class GSCForm
 			End If
 			
 			If .Rows <= 2 Then
-				CMB_GoalSeekingMethod.RENVEVIAListSetSelectedItem(0, True)
+				CMB_GoalSeekingMethod.AFTListSetSelectedItem(0, True)
 			End If
 		End With
 	End Sub
@@ -348,10 +348,10 @@ Partial Friend Class GSCForm
 		Dim Source As Integer
 		With GRD_Goals
 			If .Rows = 1 Then
-				MsgBox("Nothing to duplicate!", MsgBoxStyle.Information, RENVEVIAAppName)
+				MsgBox("Nothing to duplicate!", MsgBoxStyle.Information, AFTAppName)
 				Exit Sub
 			ElseIf .Row = 0 And .Rows > 2 Then 
-				MsgBox("Please first select a row to duplicate.", MsgBoxStyle.Information, RENVEVIAAppName)
+				MsgBox("Please first select a row to duplicate.", MsgBoxStyle.Information, AFTAppName)
 				Exit Sub
 			End If
 			' With exactly one data row and nothing selected, that row is the source.
@@ -382,10 +382,10 @@ Partial Friend Class GSCForm
 		Dim Source As Integer
 		With GRD_Variables
 			If .Rows = 1 Then
-				MsgBox("Nothing to duplicate!", MsgBoxStyle.Information, RENVEVIAAppName)
+				MsgBox("Nothing to duplicate!", MsgBoxStyle.Information, AFTAppName)
 				Exit Sub
 			ElseIf .Row = 0 And .Rows > 2 Then 
-				MsgBox("Please first select a row to duplicate.", MsgBoxStyle.Information, RENVEVIAAppName)
+				MsgBox("Please first select a row to duplicate.", MsgBoxStyle.Information, AFTAppName)
 				Exit Sub
 			End If
 			' With exactly one data row and nothing selected, that row is the source.

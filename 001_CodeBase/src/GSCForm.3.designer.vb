@@ -15,7 +15,7 @@ Partial Friend Class GSCForm
     Public WithEvents LBL_AbsoluteObjConvergence As System.Windows.Forms.Label
     Public WithEvents LBL_RelativeObjConvergence As System.Windows.Forms.Label
     Public WithEvents FRM_HardConvergence As System.Windows.Forms.GroupBox
-    Public WithEvents CMB_GradientMethod As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_GradientMethod As CodeBase.AFTComboBox
     Public WithEvents TXT_AbsoluteFiniteDifference As System.Windows.Forms.TextBox
     Public WithEvents TXT_RelativeFiniteDifference As System.Windows.Forms.TextBox
     Public WithEvents LBL_GradientMethod As System.Windows.Forms.Label

@@ -98,7 +98,7 @@ Partial Friend Class GSCForm
 
             ' With more than one variable row, the goal seeking method list is switched to item 1.
             If .Rows > 2 Then
-                CMB_GoalSeekingMethod.RENVEVIAListSetSelectedItem(1, True)
+                CMB_GoalSeekingMethod.AFTListSetSelectedItem(1, True)
             End If
 
 
@@ -139,7 +139,7 @@ Partial Friend Class GSCForm
                 StatusString &= " Select 'Goal Seek and Control' on the Analysis menu to use goal seeking."
                 StatusString &= vbCrLf & vbCrLf & "Would you like goal seeking to be turned on right now?"
                 Me.Close()
-                Answer = MsgBox(StatusString, CType(MsgBoxStyle.YesNo + MsgBoxStyle.Information, MsgBoxStyle), RENVEVIAAppName)
+                Answer = MsgBox(StatusString, CType(MsgBoxStyle.YesNo + MsgBoxStyle.Information, MsgBoxStyle), AFTAppName)
 
                 If Answer = MsgBoxResult.Yes Then
                     FORMMDI.gscAccess = gscAccessEnum.gscAccessUse

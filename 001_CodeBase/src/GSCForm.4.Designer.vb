@@ -47,7 +47,7 @@ Partial Class GSCForm
         Me.TAB_TransientTables = New C1.Win.C1Command.C1DockingTabPage
         Me._FRM_TabFolder_2 = New System.Windows.Forms.Panel
         Me.BTN_AddScaleTable = New System.Windows.Forms.Button
-        Me.CMB_ScaleTableUnits = New CodeBase.RENVEVIAComboBox
+        Me.CMB_ScaleTableUnits = New CodeBase.AFTComboBox
         Me.BTN_DeleteScaleTable = New System.Windows.Forms.Button
         Me.BTN_RenameScaleTable = New System.Windows.Forms.Button
         Me.BTN_ScaleMultiplier = New System.Windows.Forms.Button
@@ -66,9 +66,9 @@ Partial Class GSCForm
         Me.OPT_BetaUser = New System.Windows.Forms.RadioButton
         Me.OPT_BetaAuto = New System.Windows.Forms.RadioButton
         Me.LBL_BetaInitial = New System.Windows.Forms.Label
-        Me.CMB_GoalSeekingMethod = New CodeBase.RENVEVIAComboBox
+        Me.CMB_GoalSeekingMethod = New CodeBase.AFTComboBox
         Me.LBL_GoalSeekingMethod = New System.Windows.Forms.Label
-        Me.CMB_SearchMethod = New CodeBase.RENVEVIAComboBox
+        Me.CMB_SearchMethod = New CodeBase.AFTComboBox
         Me.LBL_SearchMethod = New System.Windows.Forms.Label
         Me.FRM_GoalWeighting = New System.Windows.Forms.GroupBox
         Me.CHK_UseWeightFactorsOnGoals = New System.Windows.Forms.CheckBox
@@ -84,8 +84,8 @@ Partial Class GSCForm
         Me.LBL_ObjScaledValue = New System.Windows.Forms.Label
         Me.BTN_Defaults = New System.Windows.Forms.Button
         Me.FRM_Print = New System.Windows.Forms.GroupBox
-        Me.CMB_IPRINT = New CodeBase.RENVEVIAComboBox
-        Me.CMB_DebugSeparator = New CodeBase.RENVEVIAComboBox
+        Me.CMB_IPRINT = New CodeBase.AFTComboBox
+        Me.CMB_DebugSeparator = New CodeBase.AFTComboBox
         Me.CHK_IPRINT = New System.Windows.Forms.CheckBox
         Me.CHK_TextDebug = New System.Windows.Forms.CheckBox
         Me.FRM_Iterations = New System.Windows.Forms.GroupBox
@@ -103,7 +103,7 @@ Partial Class GSCForm
         Me.LBL_AbsoluteObjConvergence = New System.Windows.Forms.Label
         Me.LBL_RelativeObjConvergence = New System.Windows.Forms.Label
         Me.FRM_Gradient = New System.Windows.Forms.GroupBox
-        Me.CMB_GradientMethod = New CodeBase.RENVEVIAComboBox
+        Me.CMB_GradientMethod = New CodeBase.AFTComboBox
         Me.TXT_AbsoluteFiniteDifference = New System.Windows.Forms.TextBox
         Me.TXT_RelativeFiniteDifference = New System.Windows.Forms.TextBox
         Me.LBL_GradientMethod = New System.Windows.Forms.Label

@@ -35,7 +35,7 @@ Partial Friend Class GSCForm
                             msg = msg & .TextMatrix(i, 4) & " is used more than once as a variable" & _
                                 " based on the same parameter." & _
                                 " Cannot use the same junction with same parameter as a variable more than once."
-                            MsgBox(msg, MsgBoxStyle.Critical, RENVEVIAAppName)
+                            MsgBox(msg, MsgBoxStyle.Critical, AFTAppName)
                             DataOK = False
                             Exit Function
                         End If
@@ -62,7 +62,7 @@ Partial Friend Class GSCForm
 
                         msg = "Goals #" & ToSTR(i) & " and #" & ToSTR(j) & _
                             " are the same. Cannot use duplicate goals."
-                        MsgBox(msg, MsgBoxStyle.Critical, RENVEVIAAppName)
+                        MsgBox(msg, MsgBoxStyle.Critical, AFTAppName)
                         DataOK = False
                         Exit Function
                     End If
@@ -91,10 +91,10 @@ Partial Friend Class GSCForm
             msg = msg & "Do you want still want to exit?"
             ' When the selected goal seeking method has list value 1, a count mismatch is not
             ' reported at all.
-            If CMB_GoalSeekingMethod.RENVEVIAListSelectedValue <> 1 Then
+            If CMB_GoalSeekingMethod.AFTListSelectedValue <> 1 Then
                 ' Unlike the other checks, Cancel here does not exit, so the bound and magnitude
                 ' checks below still run and may show their own messages.
-                ret = MsgBox(msg, MsgBoxStyle.OkCancel Or MsgBoxStyle.Question, RENVEVIAAppName)
+                ret = MsgBox(msg, MsgBoxStyle.OkCancel Or MsgBoxStyle.Question, AFTAppName)
                 If ret = MsgBoxResult.Cancel Then
                     DataOK = False
                 End If
@@ -107,7 +107,7 @@ Partial Friend Class GSCForm
                 ' Every goal row needs a value in column 6, whether it is checked or not.
                 If Len(.TextMatrix(i, 6)) = 0 Then
                     msg = "Goal #" & ToSTR(i) & " does not have a value."
-                    MsgBox(msg, MsgBoxStyle.Critical, RENVEVIAAppName)
+                    MsgBox(msg, MsgBoxStyle.Critical, AFTAppName)
                     DataOK = False
                     Exit Function
                 End If
@@ -124,7 +124,7 @@ Partial Friend Class GSCForm
                         If CSingle(.TextMatrix(i, 8)) <= CSingle(.TextMatrix(i, 7)) Then
                             msg = "Variable #" & ToSTR(i) & " (Junction " & .TextMatrix(i, 4) & ") has a" & _
                                 " lower bound which is greater than or equal to the upper bound."
-                            MsgBox(msg, MsgBoxStyle.Critical, RENVEVIAAppName)
+                            MsgBox(msg, MsgBoxStyle.Critical, AFTAppName)
                             DataOK = False
                             Exit Function
                         End If
@@ -185,7 +185,7 @@ Partial Friend Class GSCForm
         ' If nothing is selected when the option is turned on, the entry whose list value is 2 is
         ' selected.
         If CHK_TextDebug.CheckState = System.Windows.Forms.CheckState.Checked And CMB_DebugSeparator.SelectedIndex = -1 Then
-            CMB_DebugSeparator.SelectedIndex = CMB_DebugSeparator.RENVEVIAListGetIndex(2)
+            CMB_DebugSeparator.SelectedIndex = CMB_DebugSeparator.AFTListGetIndex(2)
         End If
     End Sub
     Private Sub CHK_TextDebug_MouseDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles CHK_TextDebug.MouseDown

@@ -151,7 +151,7 @@ Partial Friend Class GSCForm
 				End If
 			Else
                 MsgBoxString = "No row is selected for moving."
-                MsgBox(MsgBoxString, MsgBoxStyle.Information, RENVEVIAAppName)
+                MsgBox(MsgBoxString, MsgBoxStyle.Information, AFTAppName)
 			End If
 
 		End With
@@ -194,7 +194,7 @@ Partial Friend Class GSCForm
 				End If
 			Else
                 MsgBoxString = "No row is selected for moving."
-                MsgBox(MsgBoxString, MsgBoxStyle.Information, RENVEVIAAppName)
+                MsgBox(MsgBoxString, MsgBoxStyle.Information, AFTAppName)
 			End If
 		End With
 
@@ -234,7 +234,7 @@ Partial Friend Class GSCForm
 				End If
 			Else
                 MsgBoxString = "No row is selected for moving."
-                MsgBox(MsgBoxString, MsgBoxStyle.Information, RENVEVIAAppName)
+                MsgBox(MsgBoxString, MsgBoxStyle.Information, AFTAppName)
 			End If
 
 
@@ -274,7 +274,7 @@ Partial Friend Class GSCForm
 				End If
 			Else
                 MsgBoxString = "No row is selected for moving."
-                MsgBox(MsgBoxString, MsgBoxStyle.Information, RENVEVIAAppName)
+                MsgBox(MsgBoxString, MsgBoxStyle.Information, AFTAppName)
 			End If
 
 
@@ -310,7 +310,7 @@ Partial Friend Class GSCForm
 	'================================================================================================
     Private Sub CMB_GoalSeekingMethod_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CMB_GoalSeekingMethod.SelectedIndexChanged
 		'=================================================================================================================================================================
-		Select Case CMB_GoalSeekingMethod.RENVEVIAListSelectedValue
+		Select Case CMB_GoalSeekingMethod.AFTListSelectedValue
 			Case 0
 				' Method 0 disables the text box and both beta options. Any value other than 0 or
 				' 1 leaves these controls as they were.

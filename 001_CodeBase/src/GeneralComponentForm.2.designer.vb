@@ -3,7 +3,7 @@ Partial Class GeneralComponentForm
 
     Public WithEvents FRM_Design As System.Windows.Forms.GroupBox
     Public WithEvents CHK_DefaultIconSize As System.Windows.Forms.CheckBox
-    Public WithEvents CMB_IconSize As RENVEVIAComboBox
+    Public WithEvents CMB_IconSize As AFTComboBox
     Public WithEvents BTN_ChangeIcon As System.Windows.Forms.Button
     Public WithEvents LBL_IconSize As System.Windows.Forms.Label
     Public WithEvents IMG_Icon As System.Windows.Forms.PictureBox
@@ -15,9 +15,9 @@ Partial Class GeneralComponentForm
     Public WithEvents BTN_SelectConstraint_None As System.Windows.Forms.Button
     Public WithEvents BTN_SelectConstraint_All As System.Windows.Forms.Button
     Public WithEvents BTN_SelectConstraint_Invert As System.Windows.Forms.Button
-    Public WithEvents LST_Constraints As RENVEVIACheckedListBox
+    Public WithEvents LST_Constraints As AFTCheckedListBox
     Public WithEvents BTN_SetJctCost As System.Windows.Forms.Button
-    Public WithEvents LST_CostsInfo As RENVEVIAListBox
+    Public WithEvents LST_CostsInfo As AFTListBox
     Public WithEvents OPT_IncludeCost_All As System.Windows.Forms.RadioButton
     Public WithEvents OPT_IncludeCost_CostReportOnly As System.Windows.Forms.RadioButton
     Public WithEvents OPT_IncludeCost_DoNotInclude As System.Windows.Forms.RadioButton
@@ -30,7 +30,7 @@ Partial Class GeneralComponentForm
     Public WithEvents TXT_Notes As System.Windows.Forms.TextBox
     Public WithEvents _FRM_TabFolder_3 As System.Windows.Forms.Panel
     Public WithEvents TAB_Notes As C1.Win.C1Command.C1DockingTabPage
-    Public WithEvents LST_Undefined As RENVEVIAListBox
+    Public WithEvents LST_Undefined As AFTListBox
     Public WithEvents LBL_Undefined As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_4 As System.Windows.Forms.Panel
     Public WithEvents TAB_Status As C1.Win.C1Command.C1DockingTabPage

@@ -110,7 +110,7 @@ Partial Friend Class GeneralComponentForm
                     Dim Msg As String
                     Msg = "Only real numbers are allowed."
                     Msg = Msg & " Please enter a new value."
-                    MsgBox(Msg, MsgBoxStyle.Exclamation, GlobalMod.RENVEVIAAppName)
+                    MsgBox(Msg, MsgBoxStyle.Exclamation, GlobalMod.AFTAppName)
                     eventArgs.Cancel = True
                     GoTo EventExitSub
                 End If
@@ -157,7 +157,7 @@ EventExitSub:
     Private Sub LST_Undefined_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles LST_Undefined.SelectedIndexChanged
         With LST_Undefined
             ' Selection is cleared at once, so the list only displays items.
-            If .RENVEVIAList.Count > 0 Then .SelectedIndex = -1
+            If .AFTList.Count > 0 Then .SelectedIndex = -1
         End With
     End Sub
     Private Sub LST_Constraints_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles LST_Constraints.SelectedIndexChanged
@@ -390,7 +390,7 @@ EventExitSub:
 
         If CustomIndex <= 0 Then
             ErrorMsg = "Could not find specified custom junction type in user database."
-            MsgBox(ErrorMsg, MsgBoxStyle.Information, RENVEVIAAppName)
+            MsgBox(ErrorMsg, MsgBoxStyle.Information, AFTAppName)
             LoadFlag = False
             Exit Sub
         End If
@@ -417,11 +417,11 @@ EventExitSub:
                     And CMB_SameAs.SelectedIndex = 0 Then
             'Applying override data to pipe
 
-            OtherIndex = CMB_SameAs.RENVEVIAListSelectedValue
+            OtherIndex = CMB_SameAs.AFTListSelectedValue
             CopyOtherJct(OtherIndex, 0, True)
 
         Else
-            OtherIndex = CMB_SameAs.RENVEVIAListSelectedValue
+            OtherIndex = CMB_SameAs.AFTListSelectedValue
             OtherTag = JctObj(OtherIndex).Number
             If OtherIndex = CurrentJctIndex Then Exit Sub
             CopyOtherJct(OtherIndex, OtherTag, False)

@@ -31,7 +31,7 @@ Partial Friend Class GeneralComponentForm
                     If OPT_Loss_KConstant.Checked Then
                         TXT_Loss.BackColor = RealPipeColor
                     End If
-                    Select Case CMB_BaseAreaType.RENVEVIAListSelectedValue
+                    Select Case CMB_BaseAreaType.AFTListSelectedValue
                         Case Is = 2, 3
                             TXT_UserBaseArea.BackColor = RealPipeColor
                     End Select
@@ -197,7 +197,7 @@ Partial Friend Class GeneralComponentForm
                 Next I
                 Success = Change_ComboBox_ListIndex(CMB_MultiplierDiameterUnits, .XUnits, False, False, False)
             End With
-            CMB_BaseAreaType.SelectedIndex = CMB_BaseAreaType.RENVEVIAListGetIndex(.BaseAreaType)
+            CMB_BaseAreaType.SelectedIndex = CMB_BaseAreaType.AFTListGetIndex(.BaseAreaType)
 
             ' Only base area types 2 and above carry a user value and unit, matching the types
             ' highlighted on F2.
@@ -221,9 +221,9 @@ Partial Friend Class GeneralComponentForm
                 If JctIndex >= 0 Then LST_Constraints.SetItemChecked(JctIndex, True)
             Next I
             ' With an empty constraint list the select buttons are disabled.
-            BTN_SelectConstraint_All.Enabled = (LST_Constraints.RENVEVIAList.Count > 0)
-            BTN_SelectConstraint_None.Enabled = (LST_Constraints.RENVEVIAList.Count > 0)
-            BTN_SelectConstraint_Invert.Enabled = (LST_Constraints.RENVEVIAList.Count > 0)
+            BTN_SelectConstraint_All.Enabled = (LST_Constraints.AFTList.Count > 0)
+            BTN_SelectConstraint_None.Enabled = (LST_Constraints.AFTList.Count > 0)
+            BTN_SelectConstraint_Invert.Enabled = (LST_Constraints.AFTList.Count > 0)
 
             ClearOptions(FRM_Sizing)
             ' ClearOptions runs first, so any flag other than 0, 2 or 3 leaves no cost option
@@ -329,7 +329,7 @@ Partial Friend Class GeneralComponentForm
         ' The parent entry goes to the top with JctIndex as item data. The selection is cleared so
         ' nothing reads as chosen.
         If JctIndex > 0 Then
-            CMB_SameAs.RENVEVIAListInsert(0, "Parent Junction Data", JctIndex)
+            CMB_SameAs.AFTListInsert(0, "Parent Junction Data", JctIndex)
             CMB_SameAs.SelectedIndex = -1
         End If
 

@@ -118,7 +118,7 @@ Partial Friend Class GeneralComponentForm
         ' Guards against an event without a valid item before the list is indexed.
         If e.Index < 0 Then Exit Sub
 
-        Dim StandardId As Integer = CType(LST_DesignAlerts.Items(e.Index), RENVEVIAListItem).Value
+        Dim StandardId As Integer = CType(LST_DesignAlerts.Items(e.Index), AFTListItem).Value
         Dim DAIndex As Integer
         ' ItemCheck fires before the list applies the change, so the new state comes from
         ' e.NewValue. As a CheckState it converts to Boolean: Unchecked (0) gives False, Checked

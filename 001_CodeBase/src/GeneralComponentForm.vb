@@ -30,7 +30,7 @@ Imports RENVEVIA.FormSupport
     ''' </summary>
     Public WithEvents TIM_ButtonFlash As System.Windows.Forms.Timer
     Public WithEvents TXT_Elevation As System.Windows.Forms.TextBox
-    Public WithEvents CMB_ElevationUnits As RENVEVIAComboBox
+    Public WithEvents CMB_ElevationUnits As AFTComboBox
     Public WithEvents TXT_ElevationOut As System.Windows.Forms.TextBox
     Public WithEvents CHK_ElevationSame As System.Windows.Forms.CheckBox
     Public WithEvents LBL_ElevationIn As System.Windows.Forms.Label
@@ -41,7 +41,7 @@ Imports RENVEVIA.FormSupport
     Public WithEvents LBL_DownstreamPipe As System.Windows.Forms.Label
     Public WithEvents LBL_UpstreamPipe As System.Windows.Forms.Label
     Public WithEvents FRM_Pipes As System.Windows.Forms.GroupBox
-    Public WithEvents CMB_SameAs As RENVEVIAComboBox
+    Public WithEvents CMB_SameAs As AFTComboBox
     ''' <summary>
     ''' This one context menu owns the Paste, Clear, Import, Copy and Add Time items declared
     ''' next. Any grid that shows it shares the same items.

@@ -27,7 +27,7 @@ Partial Class GeneralOptionsForm
     Public WithEvents OPT_GeneralOptions_Option2 As System.Windows.Forms.RadioButton
     Public WithEvents OPT_GeneralOptions_Option1 As System.Windows.Forms.RadioButton
     Public WithEvents LBL_GeneralOptions As System.Windows.Forms.Label
-    Friend WithEvents PNL_Options As RENVEVIAPanel
+    Friend WithEvents PNL_Options As AFTPanel
     Friend WithEvents PNL_Remember As System.Windows.Forms.Panel
     Public WithEvents BTN_Help As System.Windows.Forms.Button
     Public WithEvents CHK_RememberSelection As System.Windows.Forms.CheckBox
@@ -49,7 +49,7 @@ Partial Class GeneralOptionsForm
         Me.BTN_Cancel = New System.Windows.Forms.Button()
         Me.BTN_OK = New System.Windows.Forms.Button()
         Me.PNL_Buttons = New System.Windows.Forms.Panel()
-        Me.PNL_Options = New CodeBase.RENVEVIAPanel()
+        Me.PNL_Options = New CodeBase.AFTPanel()
         Me.OPT_GeneralOptions_Option5 = New System.Windows.Forms.RadioButton()
         Me.OPT_GeneralOptions_Option4 = New System.Windows.Forms.RadioButton()
         Me.OPT_GeneralOptions_Option3 = New System.Windows.Forms.RadioButton()
@@ -168,7 +168,7 @@ Partial Class GeneralOptionsForm
         Me.PNL_Options.Controls.Add(Me.OPT_GeneralOptions_Option3)
         Me.PNL_Options.Controls.Add(Me.OPT_GeneralOptions_Option2)
         Me.PNL_Options.Controls.Add(Me.OPT_GeneralOptions_Option1)
-        Me.PNL_Options.FrameStyle = CodeBase.RENVEVIAPanel.FrameStyleEnum.DropShadow
+        Me.PNL_Options.FrameStyle = CodeBase.AFTPanel.FrameStyleEnum.DropShadow
         Me.PNL_Options.GradientAngle = 90.0!
         Me.PNL_Options.GradientButtonHoverDark = System.Drawing.SystemColors.Control
         Me.PNL_Options.GradientButtonHoverLight = System.Drawing.SystemColors.Control

@@ -21,12 +21,12 @@
 	Public WithEvents BTN_Help As System.Windows.Forms.Button
 	Public WithEvents BTN_Cancel As System.Windows.Forms.Button
 	Public WithEvents TXT_Elevation As System.Windows.Forms.TextBox
-	Public WithEvents CMB_ElevationUnits As RENVEVIAComboBox
+	Public WithEvents CMB_ElevationUnits As AFTComboBox
 	Public WithEvents TXT_InitialPressure As System.Windows.Forms.TextBox
-	Public WithEvents CMB_InitialPressureUnits As RENVEVIAComboBox
+	Public WithEvents CMB_InitialPressureUnits As AFTComboBox
 	Public WithEvents OPT_InitialPressure As System.Windows.Forms.RadioButton
 	Public WithEvents OPT_InitialHead As System.Windows.Forms.RadioButton
-	Public WithEvents CMB_InitialTemperatureUnits As RENVEVIAComboBox
+	Public WithEvents CMB_InitialTemperatureUnits As AFTComboBox
 	Public WithEvents TXT_InitialTemperature As System.Windows.Forms.TextBox
 	Public WithEvents LBL_InitialPressure As System.Windows.Forms.Label
 	Public WithEvents LBL_InitialTemperature As System.Windows.Forms.Label
@@ -35,7 +35,7 @@
 	Public WithEvents CHK_DisplayName As System.Windows.Forms.CheckBox
 	Public WithEvents FRM_Display As System.Windows.Forms.GroupBox
 	Public WithEvents CHK_DefaultIconSize As System.Windows.Forms.CheckBox
-	Public WithEvents CMB_IconSize As RENVEVIAComboBox
+	Public WithEvents CMB_IconSize As AFTComboBox
 	Public WithEvents LBL_IconSize As System.Windows.Forms.Label
 	Public WithEvents FRM_Icon As System.Windows.Forms.GroupBox
 	Public WithEvents TXT_DesignFactorJct As System.Windows.Forms.TextBox
@@ -52,13 +52,13 @@
 		Me.BTN_Help = New System.Windows.Forms.Button
 		Me.BTN_Cancel = New System.Windows.Forms.Button
 		Me.TXT_Elevation = New System.Windows.Forms.TextBox
-		Me.CMB_ElevationUnits = New RENVEVIAComboBox
+		Me.CMB_ElevationUnits = New AFTComboBox
 		Me.FRM_InitialPressure = New System.Windows.Forms.GroupBox
 		Me.TXT_InitialPressure = New System.Windows.Forms.TextBox
-		Me.CMB_InitialPressureUnits = New RENVEVIAComboBox
+		Me.CMB_InitialPressureUnits = New AFTComboBox
 		Me.OPT_InitialPressure = New System.Windows.Forms.RadioButton
 		Me.OPT_InitialHead = New System.Windows.Forms.RadioButton
-		Me.CMB_InitialTemperatureUnits = New RENVEVIAComboBox
+		Me.CMB_InitialTemperatureUnits = New AFTComboBox
 		Me.TXT_InitialTemperature = New System.Windows.Forms.TextBox
 		Me.LBL_InitialPressure = New System.Windows.Forms.Label
 		Me.LBL_InitialTemperature = New System.Windows.Forms.Label
@@ -67,7 +67,7 @@
 		Me.CHK_DisplayName = New System.Windows.Forms.CheckBox
 		Me.FRM_Icon = New System.Windows.Forms.GroupBox
 		Me.CHK_DefaultIconSize = New System.Windows.Forms.CheckBox
-		Me.CMB_IconSize = New RENVEVIAComboBox
+		Me.CMB_IconSize = New AFTComboBox
 		Me.LBL_IconSize = New System.Windows.Forms.Label
 		Me.FRM_Design = New System.Windows.Forms.GroupBox
 		Me.TXT_DesignFactorJct = New System.Windows.Forms.TextBox
@@ -77,7 +77,7 @@
 		Me.BTN_DAInvert = New System.Windows.Forms.Button
 		Me.BTN_DAAll = New System.Windows.Forms.Button
 		Me.BTN_DANone = New System.Windows.Forms.Button
-		Me.LST_DesignAlerts = New RENVEVIACheckedListBox
+		Me.LST_DesignAlerts = New AFTCheckedListBox
 		Me.FRM_InitialPressure.SuspendLayout()
 		Me.FRM_Display.SuspendLayout()
 		Me.FRM_Icon.SuspendLayout()
@@ -538,6 +538,6 @@
 	Public WithEvents BTN_DAInvert As System.Windows.Forms.Button
 	Public WithEvents BTN_DAAll As System.Windows.Forms.Button
 	Public WithEvents BTN_DANone As System.Windows.Forms.Button
-	Public WithEvents LST_DesignAlerts As RENVEVIACheckedListBox
+	Public WithEvents LST_DesignAlerts As AFTCheckedListBox
 #End Region 
 End Class

@@ -75,12 +75,12 @@ Friend Class GlobalJctCommonForm
 
 		With CMB_IconSize
 			.BindStart()
-			.RENVEVIAListAdd("200%", 200)
-			.RENVEVIAListAdd("150%", 150)
-			.RENVEVIAListAdd("100%", 100)
-			.RENVEVIAListAdd("75%", 75)
-			.RENVEVIAListAdd("50%", 50)
-			.RENVEVIAListAdd("25%", 25)
+			.AFTListAdd("200%", 200)
+			.AFTListAdd("150%", 150)
+			.AFTListAdd("100%", 100)
+			.AFTListAdd("75%", 75)
+			.AFTListAdd("50%", 50)
+			.AFTListAdd("25%", 25)
 			.BindEnd()
 		End With
 		
@@ -163,7 +163,7 @@ Friend Class GlobalJctCommonForm
 		
 		' The alert set is rebuilt from the checked items, so unchecked alerts are removed.
 		Call TempJctCommon.ClearAllDesignAlerts()
-		Dim item As RENVEVIAListItem
+		Dim item As AFTListItem
 		For Each item In LST_DesignAlerts.CheckedItems
 			Call TempJctCommon.AddDesignAlert(item.Value, DesignAlerts.INFORMATION_CONDITION, objtypesEnum.objtypeJct)
 		Next item

@@ -31,10 +31,10 @@ Partial Class GraphAnnotation_Form
         Me.BTN_AppDefaults = New System.Windows.Forms.Button()
         Me.BTN_SetAsDefault = New System.Windows.Forms.Button()
         Me.BTN_UserDefaults = New System.Windows.Forms.Button()
-        Me.RenveviaPanel1 = New CodeBase.RENVEVIAPanel()
+        Me.RenveviaPanel1 = New CodeBase.AFTPanel()
         Me.Label1 = New System.Windows.Forms.Label()
         Me.Label6 = New System.Windows.Forms.Label()
-        Me.cmbConnectorStyle = New CodeBase.RENVEVIAComboBox()
+        Me.cmbConnectorStyle = New CodeBase.AFTComboBox()
         Me.Label4 = New System.Windows.Forms.Label()
         Me.Label2 = New System.Windows.Forms.Label()
         Me.cmdTextColor = New System.Windows.Forms.Button()
@@ -48,7 +48,7 @@ Partial Class GraphAnnotation_Form
         Me.cmdBorderColor = New System.Windows.Forms.Button()
         Me.cmdBackColor = New System.Windows.Forms.Button()
         Me.tbBorderThick = New System.Windows.Forms.TrackBar()
-        Me.cmbBorderStyle = New CodeBase.RENVEVIAComboBox()
+        Me.cmbBorderStyle = New CodeBase.AFTComboBox()
         Me.RenveviaPanel1.SuspendLayout()
         CType(Me.tbBorderThick, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
@@ -334,14 +334,14 @@ Partial Class GraphAnnotation_Form
     Friend WithEvents Label5 As System.Windows.Forms.Label
     Friend WithEvents cmdBorderColor As System.Windows.Forms.Button
     Friend WithEvents tbBorderThick As System.Windows.Forms.TrackBar
-    Friend WithEvents cmbBorderStyle As CodeBase.RENVEVIAComboBox
+    Friend WithEvents cmbBorderStyle As CodeBase.AFTComboBox
     Friend WithEvents cmdBackColor As System.Windows.Forms.Button
     Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
     Friend WithEvents cmdDelete As System.Windows.Forms.Button
     Friend WithEvents cmdAlignLeft As System.Windows.Forms.Button
     Friend WithEvents cmdAlignCenter As System.Windows.Forms.Button
     Friend WithEvents cmdAlignRight As System.Windows.Forms.Button
-    Friend WithEvents RenveviaPanel1 As CodeBase.RENVEVIAPanel
+    Friend WithEvents RenveviaPanel1 As CodeBase.AFTPanel
     Friend WithEvents cmdTextColor As System.Windows.Forms.Button
     Public WithEvents BTN_AppDefaults As System.Windows.Forms.Button
     Public WithEvents BTN_SetAsDefault As System.Windows.Forms.Button
@@ -350,5 +350,5 @@ Partial Class GraphAnnotation_Form
     Friend WithEvents Label4 As System.Windows.Forms.Label
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents Label1 As System.Windows.Forms.Label
-    Friend WithEvents cmbConnectorStyle As RENVEVIAComboBox
+    Friend WithEvents cmbConnectorStyle As AFTComboBox
 End Class

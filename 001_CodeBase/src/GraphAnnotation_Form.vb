@@ -65,7 +65,7 @@ Friend Class GraphAnnotation_Form
         txtLabel.BackColor = CurrentLabel.BackColor
         txtLabel.ForeColor = CurrentLabel.TextColor
         SetAlignButtons()
-        cmbBorderStyle.RENVEVIAListSetSelectedItem(CurrentLabel.ShapeKind, True)
+        cmbBorderStyle.AFTListSetSelectedItem(CurrentLabel.ShapeKind, True)
         cmdBorderColor.BackColor = CurrentLabel.Border.Color
         cmdBorderColor.ForeColor = JunctionImages.IdealTextColor(CurrentLabel.Border.Color)
         cmdBackColor.BackColor = CurrentLabel.BackColor
@@ -73,7 +73,7 @@ Friend Class GraphAnnotation_Form
         cmdTextColor.BackColor = CurrentLabel.TextColor
         cmdTextColor.ForeColor = JunctionImages.IdealTextColor(CurrentLabel.TextColor)
         tbBorderThick.Value = CurrentLabel.Border.Thickness
-        cmbConnectorStyle.RENVEVIAListSetSelectedItem(CurrentLabel.ConnectorStyle, True)
+        cmbConnectorStyle.AFTListSetSelectedItem(CurrentLabel.ConnectorStyle, True)
 
         loaded = True
     End Sub

@@ -14,23 +14,23 @@ Partial Friend Class GraphDataForm
     ''' Merges newlist into the list by integer value: names are updated, items are added or
     ''' removed, and checks are kept by value rather than by position.
     ''' </summary>
-    Sub UpdateRENVEVIACheckedListBox(ByVal lst As RENVEVIACheckedListBox, ByVal newlist As SortedDictionary(Of Integer, String))
+    Sub UpdateRENVEVIACheckedListBox(ByVal lst As AFTCheckedListBox, ByVal newlist As SortedDictionary(Of Integer, String))
         Dim idx As Integer
         Dim oldchkd As New List(Of Integer)
         ' Checked values are captured first because the adds and deletes below shift indexes.
-        For Each li As RENVEVIAListItem In lst.CheckedItems
+        For Each li As AFTListItem In lst.CheckedItems
             oldchkd.Add(li.Value)
         Next
         Dim oldkeys As New List(Of Integer)
         Dim newkeys As New List(Of Integer)
         For Each key As Integer In newlist.Keys 'iterate all zone devices
-            idx = lst.RENVEVIAListGetIndex(key)
+            idx = lst.AFTListGetIndex(key)
             'If device name already exists in device list, then change the name
             If idx > -1 Then
-                lst.RENVEVIAListChangeNameText(idx, newlist(key))
+                lst.AFTListChangeNameText(idx, newlist(key))
             Else
                 'if the name does not exist in the list then add it
-                lst.RENVEVIAListAdd(newlist(key), key)
+                lst.AFTListAdd(newlist(key), key)
             End If
         Next
         'Remove extra devices from list (those that no longer occur in zone)
@@ -50,7 +50,7 @@ Partial Friend Class GraphDataForm
 
         'reset all previously checked values
         For Each chkval As Integer In oldchkd
-            idx = lst.RENVEVIAListGetIndex(chkval)
+            idx = lst.AFTListGetIndex(chkval)
             If idx > -1 Then lst.SetItemChecked(idx, True)
         Next
     End Sub
@@ -60,12 +60,12 @@ Partial Friend Class GraphDataForm
         With chklst_PvSControlValves
             .BindStart()
             For idx = 1 To NumCVsThatControl
-                .RENVEVIAListAdd(CVData(idx).ListString, CVData(idx).Number)
+                .AFTListAdd(CVData(idx).ListString, CVData(idx).Number)
             Next idx
             .BindEnd()
 
             For idx = 1 To NumCVsThatControl
-                .SetItemChecked(.RENVEVIAListGetIndex(CVData(idx).ListString), True)
+                .SetItemChecked(.AFTListGetIndex(CVData(idx).ListString), True)
             Next idx
             .SelectedItems.Clear()
             .SelectedIndex = -1
@@ -228,7 +228,7 @@ Partial Friend Class GraphDataForm
 
         ' Stays Nothing when no control valves are listed. The copy and restore loops then run
         ' zero times.
-        If (chklst_PvSControlValves.RENVEVIAList.Count > 0) Then ReDim AllControlValvesOpen(chklst_PvSControlValves.RENVEVIAList.Count) 'using a non zero based array 
+        If (chklst_PvSControlValves.AFTList.Count > 0) Then ReDim AllControlValvesOpen(chklst_PvSControlValves.AFTList.Count) 'using a non zero based array 
 
         AddHourPoint = 0
         PumpExists = PumpCurveExists()
@@ -250,9 +250,9 @@ Partial Friend Class GraphDataForm
         PumpConfig = New CPumpConfiguration()
         PumpConfig = JctHouseKeeping.JPump.PumpConfig(JctHouseKeeping.JPump.CurrentConfig)
         'find open and closed valve states
-        For idx = 1 To chklst_PvSControlValves.RENVEVIAList.Count
+        For idx = 1 To chklst_PvSControlValves.AFTList.Count
             With chklst_PvSControlValves
-                jctx = JctIndexFromTag(chklst_PvSControlValves.RENVEVIAList(idx - 1).Value)
+                jctx = JctIndexFromTag(chklst_PvSControlValves.AFTList(idx - 1).Value)
                 AllControlValvesOpen(idx) = New CJctCommon()
                 AllControlValvesOpen(idx).InitializeJctType(9)
                 AllControlValvesOpen(idx).ThisIsATempObj = True
@@ -378,11 +378,11 @@ Partial Friend Class GraphDataForm
             .DesignFlowHeadUnits = PumpFlowUnits
         End With
 
-        ' GetItemChecked and RENVEVIAList share the same index here. Checked valves get ClosedType
+        ' GetItemChecked and AFTList share the same index here. Checked valves get ClosedType
         ' 0 and SpecialCondition 2, unchecked ones ClosedType 2 and SpecialCondition 0.
-        For IdxIsPump = 0 To chklst_PvSControlValves.RENVEVIAList.Count - 1
+        For IdxIsPump = 0 To chklst_PvSControlValves.AFTList.Count - 1
             With chklst_PvSControlValves
-                jctx = JctIndexFromTag(chklst_PvSControlValves.RENVEVIAList(IdxIsPump).Value)
+                jctx = JctIndexFromTag(chklst_PvSControlValves.AFTList(IdxIsPump).Value)
                 If .GetItemChecked(IdxIsPump) Then
                     With JctObj(jctx)
                         .JControlValve.ClosedType = 0
@@ -481,8 +481,8 @@ Partial Friend Class GraphDataForm
         PumpConfig = Nothing
 
         With chklst_PvSControlValves
-            For JIdx = 0 To .RENVEVIAList.Count - 1
-                jctx = JctIndexFromTag(chklst_PvSControlValves.RENVEVIAList.Item(JIdx).Value)
+            For JIdx = 0 To .AFTList.Count - 1
+                jctx = JctIndexFromTag(chklst_PvSControlValves.AFTList.Item(JIdx).Value)
                 JctObj(jctx).CopyMeFrom(AllControlValvesOpen(JIdx + 1), 5)
                 AllControlValvesOpen(JIdx + 1) = Nothing
             Next
@@ -514,8 +514,8 @@ L2:
         PumpConfig = Nothing
 
         With chklst_PvSControlValves
-            For JIdx = 0 To .RENVEVIAList.Count - 1
-                jctx = JctIndexFromTag(chklst_PvSControlValves.RENVEVIAList.Item(JIdx).Value)
+            For JIdx = 0 To .AFTList.Count - 1
+                jctx = JctIndexFromTag(chklst_PvSControlValves.AFTList.Item(JIdx).Value)
                 JctObj(jctx).CopyMeFrom(AllControlValvesOpen(JIdx + 1), 5)
                 AllControlValvesOpen(JIdx + 1) = Nothing
             Next
@@ -536,7 +536,7 @@ ErrorHandler:
         ErrorFlag = True
 
         'Notify user of error
-        MsgBoxtoErrorMsg(Err.Description, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+        MsgBoxtoErrorMsg(Err.Description, MsgBoxStyle.Exclamation, AFTAppName)
 
         Resume L2
     End Sub
@@ -655,7 +655,7 @@ ErrorHandler:
         ErrorFlag = True
 
         'Notify user of error
-        MsgBoxtoErrorMsg(Err.Description, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+        MsgBoxtoErrorMsg(Err.Description, MsgBoxStyle.Exclamation, AFTAppName)
 
         Resume L1
 

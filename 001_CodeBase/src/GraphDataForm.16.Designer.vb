@@ -4,10 +4,10 @@ Partial Class GraphDataForm
     Public WithEvents txt_SystemFlowStart As System.Windows.Forms.TextBox
     Public WithEvents txt_SystemFlowEnd As System.Windows.Forms.TextBox
     Public WithEvents LBL_SystemFlowUnits As System.Windows.Forms.Label
-    Public WithEvents cmb_SystemYUnits As CodeBase.RENVEVIAComboBox
-    Public WithEvents cmb_SystemXUnits As CodeBase.RENVEVIAComboBox
+    Public WithEvents cmb_SystemYUnits As CodeBase.AFTComboBox
+    Public WithEvents cmb_SystemXUnits As CodeBase.AFTComboBox
     Public WithEvents chk_SystemValveStateChanges As System.Windows.Forms.CheckBox
-    Public WithEvents cmb_SystemDataPoints As CodeBase.RENVEVIAComboBox
+    Public WithEvents cmb_SystemDataPoints As CodeBase.AFTComboBox
     Public WithEvents lbl_SystemDataPoints As System.Windows.Forms.Label
     Public WithEvents lbl_SystemValveStateChanges As System.Windows.Forms.Label
     Public WithEvents lbl_SystemJunctions As System.Windows.Forms.Label
@@ -19,13 +19,13 @@ Partial Class GraphDataForm
     Friend WithEvents cmb_SystemFlowType As System.Windows.Forms.ComboBox
     Friend WithEvents cmb_SystemPressureType As System.Windows.Forms.ComboBox
     Friend WithEvents cmb_SystemSearchMethod As System.Windows.Forms.ComboBox
-    Friend WithEvents cmb_SystemJunctions As CodeBase.RENVEVIAComboBox
+    Friend WithEvents cmb_SystemJunctions As CodeBase.AFTComboBox
     Public WithEvents lbl_SlurryDataPoints As System.Windows.Forms.Label
     Public WithEvents lbl_SlurryPumpCurve As System.Windows.Forms.Label
     Public WithEvents lbl_SlurryWaterSystemCurve As System.Windows.Forms.Label
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
     Friend WithEvents lbl_XTSParameters As CodeBase.RENVEVIATableLayoutLabelWithButton
-    Public WithEvents cmb_XTSTypes As CodeBase.RENVEVIAComboBox
+    Public WithEvents cmb_XTSTypes As CodeBase.AFTComboBox
     Friend WithEvents lbl_XTSTypes As System.Windows.Forms.Label
     Friend WithEvents pnl_XTSObjectsRight As System.Windows.Forms.Panel
     Friend WithEvents pnl_XTSObjectsCommands As System.Windows.Forms.Panel
@@ -35,7 +35,7 @@ Partial Class GraphDataForm
     Friend WithEvents pnl_XTSTimeRangeOption As System.Windows.Forms.Panel
     Friend WithEvents lbl_XTSParameterFilter As System.Windows.Forms.Label
     Public WithEvents lbl_XTSTimeRange As System.Windows.Forms.Label
-    Public WithEvents cmb_XTSParameterY As CodeBase.RENVEVIAComboBox
+    Public WithEvents cmb_XTSParameterY As CodeBase.AFTComboBox
     Friend WithEvents cmb_XTSParameterFilter As System.Windows.Forms.ComboBox
     Friend WithEvents pnl_ProfilePipes As System.Windows.Forms.Panel
     Friend WithEvents pnl_GradelinePipes As System.Windows.Forms.Panel
@@ -62,5 +62,5 @@ Partial Class GraphDataForm
     Friend WithEvents pnl_TransientPipe As System.Windows.Forms.Panel
     Friend WithEvents tl_TransientPipe As CodeBase.RENVEVIATableLayout
     Public WithEvents lbl_TransientPipeDesignAlerts As System.Windows.Forms.Label
-    Public WithEvents cmb_TransientPipeParameters As CodeBase.RENVEVIAComboBox
+    Public WithEvents cmb_TransientPipeParameters As CodeBase.AFTComboBox
 End Class

@@ -146,7 +146,7 @@ Partial Friend Class GraphDataForm
                     With cmb_TransientJunctionsParameter
                         ' The selected value indexes the junction transient graph table. Its
                         ' OutputCtrlName is used as-is for both the title and the left axis.
-                        ParameterName = COMPDATA.JctTransGraphOutputParams(cmb_TransientJunctionsParameter.RENVEVIAListSelectedValue()).OutputCtrlName
+                        ParameterName = COMPDATA.JctTransGraphOutputParams(cmb_TransientJunctionsParameter.AFTListSelectedValue()).OutputCtrlName
                     End With
                     TempGraphTitle = ParameterName & " " & LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, "vs.", "", "", "", "") & " " & LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Time", "", "", "", "")
 
@@ -167,11 +167,11 @@ Partial Friend Class GraphDataForm
 
                     ' A value of -1 means no secondary parameter was chosen. TempRightTitle then
                     ' keeps its previous value.
-                    If cmb_ProfileParametersY2.RENVEVIAListSelectedValue() > -1 Then
-                        ParameterName = PipeProfileParameters(cmb_ProfileParametersY2.RENVEVIAListSelectedValue()).Description
+                    If cmb_ProfileParametersY2.AFTListSelectedValue() > -1 Then
+                        ParameterName = PipeProfileParameters(cmb_ProfileParametersY2.AFTListSelectedValue()).Description
                         ParameterName = LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, ParameterName, "", "", "", "")
                         TempRightTitle = ParameterName
-                        If UnitsExist(cmb_ProfileY2Units.RENVEVIAListSelectedNameText()) Then TempRightTitle = TempRightTitle & " " & AddParen(cmb_ProfileY2Units.RENVEVIAListSelectedNameText(), False)
+                        If UnitsExist(cmb_ProfileY2Units.AFTListSelectedNameText()) Then TempRightTitle = TempRightTitle & " " & AddParen(cmb_ProfileY2Units.AFTListSelectedNameText(), False)
                     End If
 
                 Case formusageEnum.formusageGraphGradeline
@@ -244,7 +244,7 @@ Partial Friend Class GraphDataForm
 
                     ' A value of -1 means no second Y parameter was chosen. TempRightTitle is then
                     ' left untouched.
-                    If cmb_XTSParameterY2.RENVEVIAListSelectedValue() = -1 Then GoTo XTSSkip
+                    If cmb_XTSParameterY2.AFTListSelectedValue() = -1 Then GoTo XTSSkip
                     With cmb_XTSParameterY2
                         XTSRow = cmb_XTSParameterY2.Items(.SelectedIndex).Value
                         ' The Y2 row is looked up in the table for the same component type as Y,

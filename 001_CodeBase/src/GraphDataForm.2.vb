@@ -17,15 +17,15 @@ Partial Class GraphDataForm
     Public WithEvents btn_PFAPipeStationSelectRemoveAll As System.Windows.Forms.Button
     Public WithEvents btn_PFAPipeStationSelectRemove As System.Windows.Forms.Button
     Public WithEvents btn_PFAPipeStationSelectAdd As System.Windows.Forms.Button
-    Public WithEvents lst_PFAPipeStationSelected As CodeBase.RENVEVIAListBox
-    Public WithEvents cmb_PFAFlowUnits As CodeBase.RENVEVIAComboBox
+    Public WithEvents lst_PFAPipeStationSelected As CodeBase.AFTListBox
+    Public WithEvents cmb_PFAFlowUnits As CodeBase.AFTComboBox
     Public WithEvents lbl_PFAFlowUnits As System.Windows.Forms.Label
     Public WithEvents btn_PFAPipeStationSelectAddAll As System.Windows.Forms.Button
     Public WithEvents btn_PFA_Group As System.Windows.Forms.Button
 
     Public WithEvents lbl_PvSShowCompositePumpCurves As System.Windows.Forms.Label
-    Public WithEvents cmb_PvSXUnits As CodeBase.RENVEVIAComboBox
-    Public WithEvents cmb_PvSYUnits As CodeBase.RENVEVIAComboBox
+    Public WithEvents cmb_PvSXUnits As CodeBase.AFTComboBox
+    Public WithEvents cmb_PvSYUnits As CodeBase.AFTComboBox
     Public WithEvents lbl_PvSShowCompositeEfficiencyCurve As System.Windows.Forms.Label
     Public WithEvents chk_PvSShowCompositeEfficiencyCurve As System.Windows.Forms.CheckBox
 
@@ -94,16 +94,16 @@ Partial Class GraphDataForm
         ' A junction already in the list is only reselected; nothing is marked dirty and the
         ' parameter lists are not reloaded.
         If ItemIsInList(lst_TransientJunctions, Key) Then
-            lst_TransientJunctions.RENVEVIAListSetSelectedItem(Key, True)
+            lst_TransientJunctions.AFTListSetSelectedItem(Key, True)
             Exit Sub
         End If
         ' The junction list holds one junction type at a time. Adding a junction of another type
         ' empties the list first and marks the graph title dirty.
         If ListHasDifferentJctType(lst_TransientJunctions, JctIndex) Then
-            lst_TransientJunctions.RENVEVIAList.Clear()
+            lst_TransientJunctions.AFTList.Clear()
             DirtyGraphTitle = True
         End If
-        lst_TransientJunctions.RENVEVIAListAdd(Key, GlobalMod.JctObj(JctIndex).Number)
+        lst_TransientJunctions.AFTListAdd(Key, GlobalMod.JctObj(JctIndex).Number)
         DirtyLegend = True
         ' The source selection is cleared, so the next Add needs a fresh pick; with nothing
         ' selected the handler exits at the first check.
@@ -152,20 +152,20 @@ Partial Class GraphDataForm
         ' sized to at least MaxJctIndex + 1. Slot 0 is not read.
         SortedObjects(objtypesEnum.objtypeJct, sortsetEnum.sortsetAll, GlobalMod.MaxJctIndex, JctList, 0)
         With lst_TransientJunctionsSelect
-            .RENVEVIAList.Clear()
+            .AFTList.Clear()
             For I = 1 To GlobalMod.MaxJctIndex
                 J = JctList(I)
                 ' Only junctions with nonzero TransientOutput are listed. Each row's value is the
                 ' junction number, not its index.
                 If GlobalMod.JctObj(J).TransientOutput <> 0 Then
-                    .RENVEVIAListAdd(GlobalMod.JctObj(J).NumberAndName(True, 1, False), GlobalMod.JctObj(J).Number)
+                    .AFTListAdd(GlobalMod.JctObj(J).NumberAndName(True, 1, False), GlobalMod.JctObj(J).Number)
                 End If
             Next
             ' When no junction qualifies, two placeholder rows with value -1 are added and the Add
             ' button is disabled, so the placeholders cannot be added through it.
             If .Items.Count = 0 Then
-                .RENVEVIAListAdd("No junction data saved.", -1)
-                .RENVEVIAListAdd("  (See Transient Control window)", -1)
+                .AFTListAdd("No junction data saved.", -1)
+                .AFTListAdd("  (See Transient Control window)", -1)
                 btn_TransientJunctionsAddJunction.Enabled = False
             End If
         End With
@@ -188,7 +188,7 @@ Partial Class GraphDataForm
         ValidateMe()
     End Sub
 
-    Public Sub AddNode(ByVal node As TreeNode, ByVal list As RENVEVIAListBox)
+    Public Sub AddNode(ByVal node As TreeNode, ByVal list As AFTListBox)
         '''------------------------------------------------------------------------
         ''' AddNode - The Node tag is used to identify which section or junction 
         '''   is being selected.
@@ -245,10 +245,10 @@ Partial Class GraphDataForm
         ' the set is still marked dirty.
         If ItemIsInList(list, Key) Then
         Else
-            list.RENVEVIAListAdd(Key, IStation)
+            list.AFTListAdd(Key, IStation)
             DirtyLegend = True
         End If
-        list.RENVEVIAListSetSelectedItem(Key, True)
+        list.AFTListSetSelectedItem(Key, True)
         DirtySet = True
     End Sub
 #End Region
@@ -272,14 +272,14 @@ Partial Class GraphDataForm
 
 
     Private Sub BTN_ClearJunctions_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btn_TransientJunctionsClearJunctions.Click
-        lst_TransientJunctions.RENVEVIAList.Clear()
+        lst_TransientJunctions.AFTList.Clear()
         btn_TransientJunctionsRemoveJunction.Enabled = False
         DirtySet = True
         ValidateMe()
     End Sub
 
     Private Sub BTN_ClearPipes_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btn_TransientPipeSelectClearPipes.Click
-        lst_TransientPipeSections.RENVEVIAList.Clear()
+        lst_TransientPipeSections.AFTList.Clear()
         btn_TransientPipeSelectRemovePipe.Enabled = False
         DirtySet = True
         ValidateMe()
@@ -289,7 +289,7 @@ Partial Class GraphDataForm
     End Sub
 
 
-    Private Sub SelectList(ByRef Index As Integer, ByRef List1 As RENVEVIACheckedListBox, Optional ByRef IsJctListBox As Boolean = False)
+    Private Sub SelectList(ByRef Index As Integer, ByRef List1 As AFTCheckedListBox, Optional ByRef IsJctListBox As Boolean = False)
         '''----------------------------------------------------------------------------------------
         ''' Select All, None, invert or show the one
         '''----------------------------------------------------------------------------------------
@@ -327,9 +327,9 @@ Partial Class GraphDataForm
                         For I = 0 To .LST_ShowJcts.Items.Count - 1
                             Value = .LST_ShowJcts.Items(I).Value
                             If ListType Then
-                                J = List1.RENVEVIAListGetIndex(Value)
+                                J = List1.AFTListGetIndex(Value)
                             Else
-                                J = List1.RENVEVIAListGetIndex(JctObj(Value).Number)
+                                J = List1.AFTListGetIndex(JctObj(Value).Number)
                             End If
                             ' Objects shown in the special form but absent from List1 give an
                             ' index outside the list and are skipped, so their check state in the
@@ -349,9 +349,9 @@ Partial Class GraphDataForm
                             For I = 0 To .LST_ShowJcts.Items.Count - 1
                                 Value = .LST_ShowJcts.Items(I).Value
                                 If ListType Then
-                                    J = List1.RENVEVIAListGetIndex(Value)
+                                    J = List1.AFTListGetIndex(Value)
                                 Else
-                                    J = List1.RENVEVIAListGetIndex(GlobalMod.JctObj(Value).Number)
+                                    J = List1.AFTListGetIndex(GlobalMod.JctObj(Value).Number)
                                 End If
                                 If J >= 0 And J <= List1.Items.Count - 1 Then
                                     If .LST_ShowJcts.GetItemChecked(I) Then
@@ -372,9 +372,9 @@ Partial Class GraphDataForm
                         For I = 0 To .LST_ShowPipes.Items.Count - 1
                             Value = .LST_ShowPipes.Items(I).Value
                             If ListType Then
-                                J = List1.RENVEVIAListGetIndex(Value)
+                                J = List1.AFTListGetIndex(Value)
                             Else
-                                J = List1.RENVEVIAListGetIndex(GlobalMod.PipeObj(Value).Number)
+                                J = List1.AFTListGetIndex(GlobalMod.PipeObj(Value).Number)
                             End If
                             If J >= 0 And J <= List1.Items.Count - 1 Then
                                 If List1.GetItemChecked(J) Then
@@ -389,9 +389,9 @@ Partial Class GraphDataForm
                             For I = 0 To .LST_ShowPipes.Items.Count - 1
                                 Value = .LST_ShowPipes.Items(I).Value
                                 If ListType Then
-                                    J = List1.RENVEVIAListGetIndex(Value)
+                                    J = List1.AFTListGetIndex(Value)
                                 Else
-                                    J = List1.RENVEVIAListGetIndex(GlobalMod.PipeObj(Value).Number)
+                                    J = List1.AFTListGetIndex(GlobalMod.PipeObj(Value).Number)
                                 End If
                                 If J >= 0 And J <= List1.Items.Count - 1 Then
                                     If .LST_ShowPipes.GetItemChecked(I) Then

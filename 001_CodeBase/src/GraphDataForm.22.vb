@@ -48,7 +48,7 @@ Partial Friend Class GraphDataForm
             Else
                 errstr = errstr & " Cannot produce graph."
             End If
-            MsgBoxtoErrorMsg(errstr, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+            MsgBoxtoErrorMsg(errstr, MsgBoxStyle.Exclamation, AFTAppName)
             ErrorFlag = True
             If Not CalcNumPlotsOnly Then
                 GoTo CloseAndExit
@@ -65,7 +65,7 @@ Partial Friend Class GraphDataForm
             Else
                 errstr = errstr & " Cannot produce graph."
             End If
-            MsgBoxtoErrorMsg(errstr, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+            MsgBoxtoErrorMsg(errstr, MsgBoxStyle.Exclamation, AFTAppName)
             ErrorFlag = True
             If Not CalcNumPlotsOnly Then
                 GoTo CloseAndExit
@@ -81,7 +81,7 @@ Partial Friend Class GraphDataForm
             Else
                 errstr = errstr & " Cannot produce graph."
             End If
-            MsgBoxtoErrorMsg(errstr, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+            MsgBoxtoErrorMsg(errstr, MsgBoxStyle.Exclamation, AFTAppName)
             ErrorFlag = True
             If Not CalcNumPlotsOnly Then
                 GoTo CloseAndExit
@@ -102,7 +102,7 @@ Partial Friend Class GraphDataForm
                 FindFlowPath(pipearray, NumPipes, FlowPaths, Jctarray, errstr, False)
                 If Len(errstr) > 0 Then
                     ErrorFlag = True
-                    MsgBoxtoErrorMsg(errstr, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+                    MsgBoxtoErrorMsg(errstr, MsgBoxStyle.Exclamation, AFTAppName)
                     If Not CalcNumPlotsOnly Then
                         GoTo CloseAndExit
                     Else
@@ -130,7 +130,7 @@ Partial Friend Class GraphDataForm
         TransProfile = cmb_ProfileParameters.SelectedItem.Value
 
         ' A value above -1 means a second-axis parameter was chosen.
-        If cmb_ProfileParametersY2.RENVEVIAListSelectedValue > -1 Then
+        If cmb_ProfileParametersY2.AFTListSelectedValue > -1 Then
             TransProfilePipe = cmb_ProfileParametersY2.SelectedItem.Value
         Else
             TransProfilePipe = -1
@@ -503,7 +503,7 @@ Partial Friend Class GraphDataForm
             If FORMGraph.GraphGrTransObj.NumProfilePlots = 0 Then
                 ErrorFlag = True
                 errstr = "You need to select a Parameter (Max/Min, Animation, Steady-State) to show a graph."
-                MsgBoxtoErrorMsg(errstr, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+                MsgBoxtoErrorMsg(errstr, MsgBoxStyle.Exclamation, AFTAppName)
                 If Not CalcNumPlotsOnly Then
                     GoTo CloseAndExit
                 Else
@@ -533,7 +533,7 @@ CloseAndExit:
 ErrHandler:
         TransOutFile.CloseFile(False)
         ErrorFlag = True
-        MsgBoxtoErrorMsg(Err.Description, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+        MsgBoxtoErrorMsg(Err.Description, MsgBoxStyle.Exclamation, AFTAppName)
         Resume CloseAndExit
 
     End Sub

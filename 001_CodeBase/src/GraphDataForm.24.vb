@@ -122,7 +122,7 @@ Partial Friend Class GraphDataForm
                         ErrMsg = "Error calculating composite pump curve for " & JctObj(JctIndex).NumberAndName(True, 1, True) & "."
                         ErrMsg = ErrMsg & " The pump head curve has a region that is flat which cannot be solved with this graphing method."
                         ErrMsg = ErrMsg & " If you change the pump data slghtly to make it sloped it may resolve this error."
-                        MsgBoxtoErrorMsg(ErrMsg, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, GlobalMod.RENVEVIAAppName)
+                        MsgBoxtoErrorMsg(ErrMsg, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, GlobalMod.AFTAppName)
                         ErrFlag = True
                     End If
                 End If
@@ -523,7 +523,7 @@ Partial Friend Class GraphDataForm
                         ' PumpData is 1-based up to NumPumpsWithFlow, so list position i - 1 holds
                         ' PumpData(i). The flow-range code maps list positions back to PumpData by
                         ' this order.
-                        .RENVEVIAListAdd(PumpData(i).ListString, CInt(PumpData(i).Number))
+                        .AFTListAdd(PumpData(i).ListString, CInt(PumpData(i).Number))
                     Next i
                     .BindEnd()
                     .SelectedItems.Clear()
@@ -570,7 +570,7 @@ Partial Friend Class GraphDataForm
                     .BindStart()
                     'UPGRADE_WARNING: Upper bound of collection GlobalMod.PumpData has changed from NumPumps to NumPumpsWithFlow. Click for more: 'ms-help://MS.VSCC.11.0/DFCti60186/Microsoft_VisualStudio_Languages_2010_VBAuthoring_Client/Studio/|App/MSHelpStore/common/|MS.VSCC.11.0/DFCti60186/Microsoft_VisualStudio_Languages_2010_VBAuthoring_Client/http/SOFTWARE/Microsoft/Microsoft SDKs/Windows/v7.0A/WinFX/3.0/htmlfiles/wpf_bg.htm|href
                     For i As Integer = 1 To NumPumpsWithFlow
-                        .RENVEVIAListAdd(PumpData(i).ListString, CInt(PumpData(i).Number))
+                        .AFTListAdd(PumpData(i).ListString, CInt(PumpData(i).Number))
                     Next i
                     .BindEnd()
                     .SelectedItems.Clear()
@@ -595,7 +595,7 @@ Partial Friend Class GraphDataForm
                     .BindStart()
                     'UPGRADE_WARNING: Upper bound of collection GlobalMod.PumpData has changed from NumPumps to NumPumpsWithFlow. Click for more: 'ms-help://MS.VSCC.11.0/DFCti60186/Microsoft_VisualStudio_Languages_2010_VBAuthoring_Client/Studio/|App/MSHelpStore/common/|MS.VSCC.11.0/DFCti60186/Microsoft_VisualStudio_Languages_2010_VBAuthoring_Client/http/SOFTWARE/Microsoft/Microsoft SDKs/Windows/v7.0A/WinFX/3.0/htmlfiles/wpf_bg.htm|href
                     For i As Integer = 1 To NumPumpsWithFlow
-                        .RENVEVIAListAdd(PumpData(i).ListString, CInt(PumpData(i).Number))
+                        .AFTListAdd(PumpData(i).ListString, CInt(PumpData(i).Number))
                     Next i
                     .BindEnd()
                     .SelectedItems.Clear()

@@ -85,7 +85,7 @@ Partial Friend Class GraphDataForm
                     If PipeOnOff(I) = True Then
                         ' A negative index means the pipe is not in the reloaded list, so its
                         ' earlier check is dropped.
-                        Index = chklst_GradelinePipes.RENVEVIAListGetIndex(I)
+                        Index = chklst_GradelinePipes.AFTListGetIndex(I)
                         If Index >= 0 Then .SetItemChecked(Index, True)
                     End If
                 Next
@@ -174,7 +174,7 @@ Partial Friend Class GraphDataForm
                         If PipeOnOff(I) = True Then
                             ' Negative means the pipe is gone from the rebuilt list, so its check
                             ' is not restored.
-                            Index = chklst_GradelinePipes.RENVEVIAListGetIndex(I)
+                            Index = chklst_GradelinePipes.AFTListGetIndex(I)
                             If Index >= 0 Then .SetItemChecked(Index, True)
                         End If
                     Next
@@ -245,7 +245,7 @@ Partial Friend Class GraphDataForm
                     'turn back on if checked 
                     For I = 1 To MaxPipeIndex
                         If PipeOnOff(I) = True Then
-                            Index = chklst_GradelinePipes.RENVEVIAListGetIndex(I)
+                            Index = chklst_GradelinePipes.AFTListGetIndex(I)
                             If Index >= 0 Then .SetItemChecked(Index, True)
                         End If
                     Next
@@ -313,7 +313,7 @@ Partial Friend Class GraphDataForm
                     'turn back on if checked 
                     For I = 1 To MaxPipeIndex
                         If PipeOnOff(I) = True Then
-                            Index = chklst_GradelinePipes.RENVEVIAListGetIndex(I)
+                            Index = chklst_GradelinePipes.AFTListGetIndex(I)
                             If Index >= 0 Then .SetItemChecked(Index, True)
                         End If
                     Next

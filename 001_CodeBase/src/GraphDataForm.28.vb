@@ -15,11 +15,11 @@ Partial Friend Class GraphDataForm
 		If cmb_SolutionsComponentsFilter.SelectedIndex = 1 Then
 			StructureIndex = 0
 			
-			chklst_SolutionsComponents.RENVEVIAList.Clear()
-			cmb_SolutionsXUnits.RENVEVIAList.Clear()
-			cmb_SolutionsYUnits.RENVEVIAList.Clear()
+			chklst_SolutionsComponents.AFTList.Clear()
+			cmb_SolutionsXUnits.AFTList.Clear()
+			cmb_SolutionsYUnits.AFTList.Clear()
             JUNCTION.LoadJctsIntoList(chklst_SolutionsComponents, 0, False, 0, True, False, True, True)
-            cmb_SolutionsXUnits.RENVEVIAListAdd(LanguageObj.GetLangString(GlobalMod.LangGroupEnum.langgroupGRAPH_INFO, "Junction Number", "", "", "", ""), 3)
+            cmb_SolutionsXUnits.AFTListAdd(LanguageObj.GetLangString(GlobalMod.LangGroupEnum.langgroupGRAPH_INFO, "Junction Number", "", "", "", ""), 3)
             cmb_SolutionsXUnits.SelectedIndex = 0
 			Load_ListBoxes()
 			DirtySet = True
@@ -27,11 +27,11 @@ Partial Friend Class GraphDataForm
 		If cmb_SolutionsComponentsFilter.SelectedIndex = 0 Then
 			StructureIndex = 0
 			
-			chklst_SolutionsComponents.RENVEVIAList.Clear()
-			cmb_SolutionsXUnits.RENVEVIAList.Clear()
-			cmb_SolutionsYUnits.RENVEVIAList.Clear()
+			chklst_SolutionsComponents.AFTList.Clear()
+			cmb_SolutionsXUnits.AFTList.Clear()
+			cmb_SolutionsYUnits.AFTList.Clear()
 			LoadPipesIntoList(chklst_SolutionsComponents, True, True, False)
-            cmb_SolutionsXUnits.RENVEVIAListAdd(LanguageObj.GetLangString(GlobalMod.LangGroupEnum.langgroupGRAPH_INFO, "Pipe Number", "", "", "", ""), 3)
+            cmb_SolutionsXUnits.AFTListAdd(LanguageObj.GetLangString(GlobalMod.LangGroupEnum.langgroupGRAPH_INFO, "Pipe Number", "", "", "", ""), 3)
             cmb_SolutionsXUnits.SelectedIndex = 0
 			Load_ListBoxes()
 			DirtySet = True
@@ -207,8 +207,8 @@ Partial Friend Class GraphDataForm
         OUTPUT.LoadOutputParametersIntoList(cmb_XTSParameterY2, ObjectType, Filter, False)
         ' Y2 gets a leading "(none)" entry with value -1 and is set to it, so the second axis
         ' starts empty after each filter change.
-        cmb_XTSParameterY2.RENVEVIAList.Insert(0, New RENVEVIAListItem("(none)", -1))
-        cmb_XTSParameterY2.RENVEVIAListSetSelectedItem(-1, True)
+        cmb_XTSParameterY2.AFTList.Insert(0, New AFTListItem("(none)", -1))
+        cmb_XTSParameterY2.AFTListSetSelectedItem(-1, True)
 
         LoadXTSParameters(cmb_XTSParameterY)
         ValidateMe()
@@ -290,7 +290,7 @@ Partial Friend Class GraphDataForm
 
         ' DirtyBottomTitle is already set before this exit, so the title still refreshes once the
         ' unit list exists.
-        If cmb_PvSXUnits.RENVEVIAList Is Nothing Then Exit Sub
+        If cmb_PvSXUnits.AFTList Is Nothing Then Exit Sub
         UpdatePumpFlowData()
         UpdatePumpListBox()
         UpdateControlValveFlowData()

@@ -3,7 +3,7 @@ Partial Class GraphDataForm
 
     Public WithEvents txt_XTSTimeRangeStop As System.Windows.Forms.TextBox
     Public WithEvents txt_XTSTimeRangeStart As System.Windows.Forms.TextBox
-    Public WithEvents chklst_XTSObjects As CodeBase.RENVEVIACheckedListBox
+    Public WithEvents chklst_XTSObjects As CodeBase.AFTCheckedListBox
     Public WithEvents btn_XTSObjects_Special As System.Windows.Forms.Button
     Public WithEvents btn_XTSObjects_All As System.Windows.Forms.Button
     Public WithEvents btn_XTSObjects_None As System.Windows.Forms.Button
@@ -15,13 +15,13 @@ Partial Class GraphDataForm
     Public WithEvents lbl_XTSXUnits As System.Windows.Forms.Label
     Public WithEvents tab_XTS As DevExpress.XtraTab.XtraTabPage
     Public WithEvents chk_SlurryShowWaterCurve As System.Windows.Forms.CheckBox
-    Public WithEvents cmb_SlurryXUnits As CodeBase.RENVEVIAComboBox
-    Public WithEvents cmb_SlurryYUnits As CodeBase.RENVEVIAComboBox
-    Public WithEvents cmb_SlurryFlowParameter As CodeBase.RENVEVIAComboBox
-    Public WithEvents cmb_SlurryPressureParameter As CodeBase.RENVEVIAComboBox
+    Public WithEvents cmb_SlurryXUnits As CodeBase.AFTComboBox
+    Public WithEvents cmb_SlurryYUnits As CodeBase.AFTComboBox
+    Public WithEvents cmb_SlurryFlowParameter As CodeBase.AFTComboBox
+    Public WithEvents cmb_SlurryPressureParameter As CodeBase.AFTComboBox
     Public WithEvents txt_SlurryStart As System.Windows.Forms.TextBox
     Public WithEvents txt_SlurryEnd As System.Windows.Forms.TextBox
-    Public WithEvents cmb_SlurryDataPoints As CodeBase.RENVEVIAComboBox
+    Public WithEvents cmb_SlurryDataPoints As CodeBase.AFTComboBox
     Public WithEvents lbl_SlurryStartSystemCurve As System.Windows.Forms.Label
     Public WithEvents lbl_SlurryOperatingPointHeader As System.Windows.Forms.Label
     Public WithEvents lbl_SlurryVsmHeader As System.Windows.Forms.Label
@@ -39,8 +39,8 @@ Partial Class GraphDataForm
     Public WithEvents opt_StartStoptimeForce_AllTimes As System.Windows.Forms.RadioButton
     Public WithEvents opt_StartStoptimeForce_UserSpecified As System.Windows.Forms.RadioButton
     Public WithEvents frm_TimeFrameForce As System.Windows.Forms.Panel
-    Public WithEvents cmb_XUnits_Forces As CodeBase.RENVEVIAComboBox
-    Public WithEvents cmb_YUnits_Forces As CodeBase.RENVEVIAComboBox
+    Public WithEvents cmb_XUnits_Forces As CodeBase.AFTComboBox
+    Public WithEvents cmb_YUnits_Forces As CodeBase.AFTComboBox
     Public WithEvents opt_DisplayPairs_ShowApplied As System.Windows.Forms.RadioButton
     Public WithEvents opt_DisplayPairs_ShowAll As System.Windows.Forms.RadioButton
     Public WithEvents btn_SelectGridPair_Invert As System.Windows.Forms.Button
@@ -50,7 +50,7 @@ Partial Class GraphDataForm
     Public WithEvents chk_ForcesComponentsFriction As System.Windows.Forms.CheckBox
     Public WithEvents btn_ForcesComponentsDefault As System.Windows.Forms.Button
     Public WithEvents btn_ForcesComponentsIncludeFrictionHelp As System.Windows.Forms.Button
-    Public WithEvents lst_ForceWarnings As CodeBase.RENVEVIAListBox
+    Public WithEvents lst_ForceWarnings As CodeBase.AFTListBox
     Public WithEvents btn_ForcesWarningHelp As System.Windows.Forms.Button
     Public WithEvents GRD_ForcesGraphData As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
 End Class

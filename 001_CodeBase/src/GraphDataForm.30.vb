@@ -15,18 +15,18 @@ Partial Friend Class GraphDataForm
         'Saves the data used to reproduce the graph
         Dim GraphMulti As GraphMultiParms
         Dim i As Integer
-        Dim D As RENVEVIAListItem
+        Dim D As AFTListItem
         Dim S As String
         Dim GraphMultiPump As GraphMultiPump
-        Dim Chk As RENVEVIAListItem
-        Dim chkForce As RENVEVIAListItem
-        Dim chkJct As RENVEVIAListItem
+        Dim Chk As AFTListItem
+        Dim chkForce As AFTListItem
+        Dim chkJct As AFTListItem
         Dim jctResultGraph As GraphMultiParms
-        Dim chk1 As RENVEVIAListItem
+        Dim chk1 As AFTListItem
         Dim strName As String
         Dim str() As String
         Dim pipeResultGraph As GraphMultiParms
-        Dim chkPFA As RENVEVIAListItem
+        Dim chkPFA As AFTListItem
         Dim strNamePFA As String
         Dim strPFA() As String
 
@@ -87,8 +87,8 @@ Partial Friend Class GraphDataForm
 
                     .ShowSteadyState = chk_GradelineSteadyState.Checked
                     .ShowDesignAlerts = chk_GradelineDesignAlerts.Checked
-                    .XUnits = cmb_GradelineXUnits.RENVEVIAListSelectedNameText
-                    .YUnits = cmb_GradelineYUnits.RENVEVIAListSelectedNameText
+                    .XUnits = cmb_GradelineXUnits.AFTListSelectedNameText
+                    .YUnits = cmb_GradelineYUnits.AFTListSelectedNameText
                     .FlowType = cmb_GradelineAnimationTimeUnits.SelectedIndex
 
 
@@ -106,8 +106,8 @@ Partial Friend Class GraphDataForm
                     Next i
                     ' Order matters: the first entry is the Y parameter and the second the Y2
                     ' parameter.
-                    .Parameters.Add(cmb_ProfileParameters.RENVEVIAListSelectedValue)
-                    .Parameters.Add(cmb_ProfileParametersY2.RENVEVIAListSelectedValue)
+                    .Parameters.Add(cmb_ProfileParameters.AFTListSelectedValue)
+                    .Parameters.Add(cmb_ProfileParametersY2.AFTListSelectedValue)
                     .ShowMaxMin = cmb_ProfileMaxMin.SelectedIndex
 
                     If opt_ProfileAnimateNone.Checked Then
@@ -120,12 +120,12 @@ Partial Friend Class GraphDataForm
 
                     .ShowSteadyState = chk_ProfileSteadyState.Checked
                     .ShowDesignAlerts = chk_ProfileDesignAlerts.Checked
-                    .XUnits = cmb_ProfileXUnits.RENVEVIAListSelectedNameText
-                    .YUnits = cmb_ProfileYUnits.RENVEVIAListSelectedNameText
+                    .XUnits = cmb_ProfileXUnits.AFTListSelectedNameText
+                    .YUnits = cmb_ProfileYUnits.AFTListSelectedNameText
 
                     ' Profile graphs keep the Y2 units in List3, while the transient junction,
                     ' pipe and force graphs keep them in List2.
-                    .List3.Add(cmb_ProfileY2Units.RENVEVIAListSelectedValue)
+                    .List3.Add(cmb_ProfileY2Units.AFTListSelectedValue)
 
                     'Now the Multiparams
                     For Each GraphMulti In tvw_ProfileParameters.GetGraphs
@@ -149,8 +149,8 @@ Partial Friend Class GraphDataForm
                     .ShowEfficiencyCurve = chk_SlurryShowPumpCurve.Checked
                     .List1.Add(cmb_SlurryFlowParameter.SelectedItem.value)
                     .Parameters.Add(cmb_SlurryPressureParameter.SelectedItem.value)
-                    .XUnits = cmb_SlurryXUnits.RENVEVIAListSelectedNameText
-                    .YUnits = cmb_SlurryYUnits.RENVEVIAListSelectedNameText
+                    .XUnits = cmb_SlurryXUnits.AFTListSelectedNameText
+                    .YUnits = cmb_SlurryYUnits.AFTListSelectedNameText
 
                 Case formusageEnum.formusageGraphSolutions
                     .GraphType = formusageEnum.formusageGraphSolutions
@@ -162,8 +162,8 @@ Partial Friend Class GraphDataForm
                     For Each Chk In chklst_SolutionsParameters.CheckedItems
                         .Parameters.Add(Chk.Value)
                     Next Chk
-                    .XUnits = cmb_SolutionsXUnits.RENVEVIAListSelectedNameText
-                    .YUnits = cmb_SolutionsYUnits.RENVEVIAListSelectedNameText
+                    .XUnits = cmb_SolutionsXUnits.AFTListSelectedNameText
+                    .YUnits = cmb_SolutionsYUnits.AFTListSelectedNameText
 
                 Case formusageEnum.formusageGraphSystemCurve
                     .GraphType = formusageEnum.formusageGraphSystemCurve
@@ -177,8 +177,8 @@ Partial Friend Class GraphDataForm
                     ' This is the combo index, not the item value used in the slurry and
                     ' pump-versus-system cases.
                     .DataPointPerCurve = cmb_SystemDataPoints.SelectedIndex
-                    .XUnits = cmb_SystemXUnits.RENVEVIAListSelectedNameText
-                    .YUnits = cmb_SystemYUnits.RENVEVIAListSelectedNameText
+                    .XUnits = cmb_SystemXUnits.AFTListSelectedNameText
+                    .YUnits = cmb_SystemYUnits.AFTListSelectedNameText
 
                 Case formusageEnum.formusagePumpSystemCurve
                     .GraphType = formusageEnum.formusagePumpSystemCurve
@@ -216,8 +216,8 @@ Partial Friend Class GraphDataForm
                     .ShowAllCompositeCombinations = chk_PvSShowCompositePumpCurves.Checked
                     .ShowEfficiencyCurve = chk_PvSShowCompositeEfficiencyCurve.Checked
                     .DataPointPerCurve = cmb_PvSDataPoints.SelectedItem.value
-                    .XUnits = cmb_PvSXUnits.RENVEVIAListSelectedNameText
-                    .YUnits = cmb_PvSYUnits.RENVEVIAListSelectedNameText
+                    .XUnits = cmb_PvSXUnits.AFTListSelectedNameText
+                    .YUnits = cmb_PvSYUnits.AFTListSelectedNameText
                     For Each GraphMultiPump In tvw_PVSMultiPump.GetPumps(GraphDatMultiPump.GetPumpsEnum.All, False)
                         .MultiPumps.Add(GraphMultiPump)
                     Next
@@ -252,9 +252,9 @@ Partial Friend Class GraphDataForm
                     ' ShowSteadyState the friction option. They must be mapped back by graph type.
                     .ShowDesignAlerts = chk_ForcesComponentsMomentum.Checked
                     .ShowSteadyState = chk_ForcesComponentsFriction.Checked
-                    .XUnits = cmb_XUnits_Forces.RENVEVIAListSelectedNameText
-                    .YUnits = cmb_YUnits_Forces.RENVEVIAListSelectedNameText
-                    .List2.Add(cmb_YUnits_ForcesY2.RENVEVIAListSelectedValue)
+                    .XUnits = cmb_XUnits_Forces.AFTListSelectedNameText
+                    .YUnits = cmb_YUnits_Forces.AFTListSelectedNameText
+                    .List2.Add(cmb_YUnits_ForcesY2.AFTListSelectedValue)
 
                 Case formusageEnum.formusageTransientWHJctData
                     .GraphType = formusageEnum.formusageTransientWHJctData
@@ -275,12 +275,12 @@ Partial Friend Class GraphDataForm
                         .FlowRateStart = Val(txt_TransientJunctionsStartTime.Text)
                         .FlowRateEnd = Val(txt_TransientJunctionsStoptime.Text)
                     End If
-                    .Parameters.Add(cmb_TransientJunctionsParameter.RENVEVIAListSelectedValue)
-                    .Parameters.Add(cmb_TransientJunctionsParameterY2.RENVEVIAListSelectedValue)
+                    .Parameters.Add(cmb_TransientJunctionsParameter.AFTListSelectedValue)
+                    .Parameters.Add(cmb_TransientJunctionsParameterY2.AFTListSelectedValue)
                     .ShowDesignAlerts = chk_TransientJunctionsDesignAlerts.Checked
-                    .XUnits = cmb_TransientJunctionsXUnits.RENVEVIAListSelectedNameText
-                    .YUnits = cmb_TransientJunctionsYUnits.RENVEVIAListSelectedNameText
-                    .List2.Add(cmb_TransientJunctionsY2Units.RENVEVIAListSelectedValue)
+                    .XUnits = cmb_TransientJunctionsXUnits.AFTListSelectedNameText
+                    .YUnits = cmb_TransientJunctionsYUnits.AFTListSelectedNameText
+                    .List2.Add(cmb_TransientJunctionsY2Units.AFTListSelectedValue)
                     'Now the Multiparams
                     For Each jctResultGraph In tvw_TransientJunctionParameters.GetGraphs
                         .Multiparams.Add(jctResultGraph)
@@ -322,12 +322,12 @@ Partial Friend Class GraphDataForm
                         .FlowRateStart = Val(txt_TransientPipeStartTime.Text)
                         .FlowRateEnd = Val(txt_TransientPipeStoptime.Text)
                     End If
-                    .Parameters.Add(cmb_TransientPipeParameters.RENVEVIAListSelectedValue)
-                    .Parameters.Add(cmb_TransientPipeParametersY2.RENVEVIAListSelectedValue)
+                    .Parameters.Add(cmb_TransientPipeParameters.AFTListSelectedValue)
+                    .Parameters.Add(cmb_TransientPipeParametersY2.AFTListSelectedValue)
                     .ShowDesignAlerts = CHK_TransientPipeDesignAlerts.Checked
-                    .XUnits = cmb_TransientPipeXUnits.RENVEVIAListSelectedNameText
-                    .YUnits = cmb_TransientPipeYUnits.RENVEVIAListSelectedNameText
-                    .List2.Add(cmb_TransientPipeYUnitsY2.RENVEVIAListSelectedValue)
+                    .XUnits = cmb_TransientPipeXUnits.AFTListSelectedNameText
+                    .YUnits = cmb_TransientPipeYUnits.AFTListSelectedNameText
+                    .List2.Add(cmb_TransientPipeYUnitsY2.AFTListSelectedValue)
                     'Now the Multiparams
                     For Each pipeResultGraph In tvw_TransientPipeParameters.GetGraphs
                         .Multiparams.Add(pipeResultGraph)
@@ -337,7 +337,7 @@ Partial Friend Class GraphDataForm
                     .GraphType = formusageEnum.formusageTransientXTSData
                     ' PathType takes the selected value here, not the SelectedIndex used by the
                     ' gradeline and profile graphs.
-                    .PathType = cmb_XTSTypes.RENVEVIAListSelectedValue
+                    .PathType = cmb_XTSTypes.AFTListSelectedValue
                     For Each Chk In chklst_XTSObjects.CheckedItems
                         .List1.Add(Chk.Value)
                     Next Chk
@@ -352,9 +352,9 @@ Partial Friend Class GraphDataForm
                         .FlowRateEnd = txt_XTSTimeRangeStop.Text
                     End If
                     .ParameterFilter = cmb_XTSParameterFilter.SelectedIndex
-                    .Parameters.Add(cmb_XTSParameterY.RENVEVIAListSelectedValue)
-                    .XUnits = cmb_XTSXUnits.RENVEVIAListSelectedNameText
-                    .YUnits = cmb_XTSYUnits.RENVEVIAListSelectedNameText
+                    .Parameters.Add(cmb_XTSParameterY.AFTListSelectedValue)
+                    .XUnits = cmb_XTSXUnits.AFTListSelectedNameText
+                    .YUnits = cmb_XTSYUnits.AFTListSelectedNameText
 
                     ' now the Multiparams
                     For Each pipeResultGraph In tvw_XTSParameters.GetGraphs
@@ -386,8 +386,8 @@ Partial Friend Class GraphDataForm
                         End If
                     Next chkPFA
 
-                    .XUnits = cmb_PFAPressureUnits.RENVEVIAListSelectedNameText
-                    .YUnits = cmb_PFAFlowUnits.RENVEVIAListSelectedNameText
+                    .XUnits = cmb_PFAPressureUnits.AFTListSelectedNameText
+                    .YUnits = cmb_PFAFlowUnits.AFTListSelectedNameText
 
 
             End Select

@@ -105,7 +105,7 @@ Partial Friend Class GraphDataForm
         With lst_PFAPipeStationSelected
 
             If .SelectedIndex >= 0 Then
-                .RENVEVIAList.Remove(CType(.SelectedItem, RENVEVIAListItem))
+                .AFTList.Remove(CType(.SelectedItem, AFTListItem))
                 ' The legend is marked dirty only when an item was actually removed.
                 DirtyLegend = True
             End If
@@ -122,7 +122,7 @@ Partial Friend Class GraphDataForm
 
 
     Private Sub btn_PFAPipeStationSelectRemoveAll_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btn_PFAPipeStationSelectRemoveAll.Click
-        lst_PFAPipeStationSelected.RENVEVIAList.Clear()
+        lst_PFAPipeStationSelected.AFTList.Clear()
         btn_PFAPipeStationSelectRemove.Enabled = False
         DirtySet = True
         ValidateMe()
@@ -437,12 +437,12 @@ Partial Friend Class GraphDataForm
             Dim TempSelectedList As GraphMultiPumps = tvw_PVSMultiPump.GetPumps(GraphDatMultiPump.GetPumpsEnum.Checked, True)
             ' Checks both directions, so that a checked list item missing from the tree and a tree
             ' pump missing from the checked list each force a resync.
-            For Each Old As RENVEVIAListItem In chklst_PvSMultiplePumps.CheckedItems
+            For Each Old As AFTListItem In chklst_PvSMultiplePumps.CheckedItems
                 If TempSelectedList.ContainsTag(Old.Value) Then Continue For
                 UpdateCheckedPumps = True
             Next Old
             For Each item In TempSelectedList
-                If chklst_PvSMultiplePumps.RENVEVIAListItemDataIsChecked(item.Tag) Then Continue For
+                If chklst_PvSMultiplePumps.AFTListItemDataIsChecked(item.Tag) Then Continue For
                 UpdateCheckedPumps = True
             Next item
 
@@ -455,7 +455,7 @@ Partial Friend Class GraphDataForm
                 Next i
                 For Each item In tvw_PVSMultiPump.GetPumps(GraphDatMultiPump.GetPumpsEnum.All, False)
                     If item.show Then
-                        chklst_PvSMultiplePumps.RENVEVIAListSetCheckedItem(item.Tag)
+                        chklst_PvSMultiplePumps.AFTListSetCheckedItem(item.Tag)
                     End If
                 Next item
                 ' Called with Nothing arguments to run the same update a user click would trigger.
@@ -469,8 +469,8 @@ Partial Friend Class GraphDataForm
             ' reselected when its value differs from the tree's tag.
             If SelectedTag > 0 Then
                 'when switching from multiple to single pump, lst_PvSSinglePumps may have a different value
-                If SelectedTag <> lst_PvSSinglePumps.RENVEVIAListSelectedValue Then
-                    lst_PvSSinglePumps.RENVEVIAListSetSelectedItem(SelectedTag, True)
+                If SelectedTag <> lst_PvSSinglePumps.AFTListSelectedValue Then
+                    lst_PvSSinglePumps.AFTListSetSelectedItem(SelectedTag, True)
                 End If
             End If
         End If

@@ -55,7 +55,7 @@ Partial Friend Class GraphDataForm
 
         If Len(ErrorMessage) > 0 Then
             ErrorFlag = True
-            MsgBoxtoErrorMsg(ErrorMessage, MsgBoxStyle.Information, RENVEVIAAppName)
+            MsgBoxtoErrorMsg(ErrorMessage, MsgBoxStyle.Information, AFTAppName)
             Exit Sub
         End If
 

@@ -380,7 +380,7 @@ Partial Class GraphDataForm
         Me.lbl_ProfileParameter.RENVEVIADisplayAllItems = False
         Me.lbl_ProfileParameter.RENVEVIAExpandText = "Primary Parameter:"
         Me.lbl_ProfileParameter.RENVEVIAExpandTip = "Hide Secondary Y-Axis Parameter"
-        Me.lbl_ProfileParameter.RENVEVIAListControl = Nothing
+        Me.lbl_ProfileParameter.AFTListControl = Nothing
         Me.lbl_ProfileParameter.BackColor = System.Drawing.SystemColors.Control
         Me.lbl_ProfileParameter.Dock = System.Windows.Forms.DockStyle.Fill
         Me.lbl_ProfileParameter.Location = New System.Drawing.Point(1, 242)

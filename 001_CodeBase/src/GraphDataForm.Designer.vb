@@ -33,18 +33,18 @@ Partial Class GraphDataForm
     Public WithEvents chk_PvSValveStateChanges As System.Windows.Forms.CheckBox
     Public WithEvents btn_PvSSelectAllControlValves As System.Windows.Forms.Button
     Public WithEvents btn_PvSSelectNoneControlValves As System.Windows.Forms.Button
-    Public WithEvents chklst_PvSMultiplePumps As CodeBase.RENVEVIACheckedListBox
-    Public WithEvents cmb_PvSDataPoints As CodeBase.RENVEVIAComboBox
-    Public WithEvents chklst_PvSControlValves As CodeBase.RENVEVIACheckedListBox
+    Public WithEvents chklst_PvSMultiplePumps As CodeBase.AFTCheckedListBox
+    Public WithEvents cmb_PvSDataPoints As CodeBase.AFTComboBox
+    Public WithEvents chklst_PvSControlValves As CodeBase.AFTCheckedListBox
     Public WithEvents btn_PvSSelectAllPumps As System.Windows.Forms.Button
     Public WithEvents btn_PvSSelectNonePumps As System.Windows.Forms.Button
-    Public WithEvents lst_PvSSinglePumps As CodeBase.RENVEVIAListBox
+    Public WithEvents lst_PvSSinglePumps As CodeBase.AFTListBox
     Public WithEvents lbl_PvSDataPoints As System.Windows.Forms.Label
     Public WithEvents tab_PvS As DevExpress.XtraTab.XtraTabPage
     Public WithEvents tab_SystemCurve As DevExpress.XtraTab.XtraTabPage
-    Public WithEvents cmb_TransientPipeYUnits As CodeBase.RENVEVIAComboBox
-    Public WithEvents cmb_TransientPipeXUnits As CodeBase.RENVEVIAComboBox
-    Public WithEvents lst_TransientPipeSections As CodeBase.RENVEVIAListBox
+    Public WithEvents cmb_TransientPipeYUnits As CodeBase.AFTComboBox
+    Public WithEvents cmb_TransientPipeXUnits As CodeBase.AFTComboBox
+    Public WithEvents lst_TransientPipeSections As CodeBase.AFTListBox
     Public WithEvents btn_TransientPipeSelectAddPipe As System.Windows.Forms.Button
     Public WithEvents btn_TransientPipeSelectRemovePipe As System.Windows.Forms.Button
     Public WithEvents btn_TransientPipeSelectClearPipes As System.Windows.Forms.Button
@@ -67,5 +67,5 @@ Partial Class GraphDataForm
     Public WithEvents txt_TransientJunctionsStartTime As System.Windows.Forms.TextBox
     Public WithEvents pnl_TransientJunctionsTimeFrame As System.Windows.Forms.Panel
     Public WithEvents btn_TransientJunctionsRemoveJunction As System.Windows.Forms.Button
-    Public WithEvents lst_TransientJunctions As CodeBase.RENVEVIAListBox
+    Public WithEvents lst_TransientJunctions As CodeBase.AFTListBox
 End Class

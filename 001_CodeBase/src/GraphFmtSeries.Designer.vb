@@ -36,15 +36,15 @@ Partial Class GraphFmtSeries
         Me.lblSeries = New System.Windows.Forms.Label
         Me.Label1 = New System.Windows.Forms.Label
         Me.Label2 = New System.Windows.Forms.Label
-        Me.pnlSep = New CodeBase.RENVEVIAPanel
+        Me.pnlSep = New CodeBase.AFTPanel
         Me.Panel3 = New System.Windows.Forms.Panel
-        Me.cmbShapeStyle = New CodeBase.RENVEVIAComboBox
+        Me.cmbShapeStyle = New CodeBase.AFTComboBox
         Me.chkShowMarker = New System.Windows.Forms.CheckBox
         Me.lblMarker = New System.Windows.Forms.Label
         Me.lblLineThick = New System.Windows.Forms.Label
-        Me.tbLineThick = New CodeBase.RENVEVIATrackBar
+        Me.tbLineThick = New CodeBase.AFTTrackBar
         Me.Label6 = New System.Windows.Forms.Label
-        Me.cmbLineStyle = New CodeBase.RENVEVIAComboBox
+        Me.cmbLineStyle = New CodeBase.AFTComboBox
         Me.Label5 = New System.Windows.Forms.Label
         Me.Label4 = New System.Windows.Forms.Label
         Me.btnDefault = New System.Windows.Forms.Button
@@ -298,7 +298,7 @@ Partial Class GraphFmtSeries
         Me.tbLineThick.ColorBarPen = System.Drawing.SystemColors.ControlDark
         Me.tbLineThick.ColorElapsedInner = System.Drawing.Color.LawnGreen
         Me.tbLineThick.ColorElapsedOuter = System.Drawing.Color.LimeGreen
-        Me.tbLineThick.ColorScheme = CodeBase.RENVEVIATrackBar.ColorSchemes.RENVEVIAGreen
+        Me.tbLineThick.ColorScheme = CodeBase.AFTTrackBar.ColorSchemes.AFTGreen
         Me.tbLineThick.ColorThumbInner = System.Drawing.SystemColors.ControlLight
         Me.tbLineThick.ColorThumbOuter = System.Drawing.SystemColors.Control
         Me.tbLineThick.ColorThumbPen = System.Drawing.SystemColors.ControlDarkDark
@@ -432,7 +432,7 @@ Partial Class GraphFmtSeries
     Friend WithEvents BtnCancel As System.Windows.Forms.Button
     Friend WithEvents btnOK As System.Windows.Forms.Button
     Friend WithEvents GraphFmtUC1 As CodeBase.GraphFmtUC
-    Friend WithEvents pnlSep As CodeBase.RENVEVIAPanel
+    Friend WithEvents pnlSep As CodeBase.AFTPanel
     Friend WithEvents pnlPalette As System.Windows.Forms.Panel
     Friend WithEvents btnOKPalette As System.Windows.Forms.Button
     Friend WithEvents btnCancelPalette As System.Windows.Forms.Button
@@ -445,11 +445,11 @@ Partial Class GraphFmtSeries
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents lblSeries As System.Windows.Forms.Label
     Friend WithEvents Panel3 As System.Windows.Forms.Panel
-    Friend WithEvents cmbLineStyle As CodeBase.RENVEVIAComboBox
-    Friend WithEvents tbLineThick As CodeBase.RENVEVIATrackBar
+    Friend WithEvents cmbLineStyle As CodeBase.AFTComboBox
+    Friend WithEvents tbLineThick As CodeBase.AFTTrackBar
     Friend WithEvents lblLineThick As System.Windows.Forms.Label
     Friend WithEvents chkShowMarker As System.Windows.Forms.CheckBox
-    Friend WithEvents cmbShapeStyle As CodeBase.RENVEVIAComboBox
+    Friend WithEvents cmbShapeStyle As CodeBase.AFTComboBox
     Friend WithEvents Label4 As System.Windows.Forms.Label
     Friend WithEvents lblMarker As System.Windows.Forms.Label
     Friend WithEvents Label6 As System.Windows.Forms.Label

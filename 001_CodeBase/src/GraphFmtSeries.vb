@@ -41,13 +41,13 @@ Public Class GraphFmtSeries
         cmbLineStyle.BindEnum(GetType(DevExpress.XtraCharts.DashStyle))
         ' The first dash style entry is dropped, so combo indices are offset from the enum values.
         ' Indices are copied to the rows by position, so the row combos must hold the same list.
-        cmbLineStyle.RENVEVIAList.RemoveAt(0)
+        cmbLineStyle.AFTList.RemoveAt(0)
 
         cmbShapeStyle.SelectedIndex = 0
 
         tbLineThick.Value = 1
 
-        cmbShapeStyle.RENVEVIAListSetSelectedItem("Circle", True)
+        cmbShapeStyle.AFTListSetSelectedItem("Circle", True)
 
         chkShowMarker.Checked = False
 

@@ -342,7 +342,7 @@ Partial Friend Class GraphForm
         ' The menu is built only once, so handlers are attached once and units added to the list
         ' later do not appear.
         If tb_gr_timeUnits.CommandLinks.Count = 0 Then
-            For Each Item As RENVEVIAListItem In FORMGraphData.cmb_ProfileAnimationTimeUnits.Items
+            For Each Item As AFTListItem In FORMGraphData.cmb_ProfileAnimationTimeUnits.Items
                 Dim Link As New C1.Win.C1Command.C1CommandLink
                 Dim Com As New C1.Win.C1Command.C1Command
 

@@ -48,7 +48,7 @@ Partial Class GraphForm
     Friend WithEvents caTR As RENVEVIAContentAlign
     Friend WithEvents caTL As RENVEVIAContentAlign
     Friend WithEvents pnlFont As System.Windows.Forms.Panel
-    Friend WithEvents tbL As RENVEVIATrackBar
+    Friend WithEvents tbL As AFTTrackBar
     Friend WithEvents lblFont As System.Windows.Forms.Label
     Friend WithEvents tb_gr_FontLink As C1.Win.C1Command.C1CommandLink
     Friend WithEvents tb_gr_Font As C1.Win.C1Command.C1CommandControl

@@ -37,15 +37,15 @@ Partial Class GraphFormatSeries_Form
         Me.lblSeries = New System.Windows.Forms.Label
         Me.Label1 = New System.Windows.Forms.Label
         Me.Label2 = New System.Windows.Forms.Label
-        Me.pnlSep = New RENVEVIAPanel
+        Me.pnlSep = New AFTPanel
         Me.Panel3 = New System.Windows.Forms.Panel
-        Me.cmbShapeStyle = New RENVEVIAComboBox
+        Me.cmbShapeStyle = New AFTComboBox
         Me.chkShowMarker = New System.Windows.Forms.CheckBox
         Me.lblMarker = New System.Windows.Forms.Label
         Me.lblLineThick = New System.Windows.Forms.Label
-        Me.tbLineThick = New RENVEVIATrackBar
+        Me.tbLineThick = New AFTTrackBar
         Me.Label6 = New System.Windows.Forms.Label
-        Me.cmbLineStyle = New RENVEVIAComboBox
+        Me.cmbLineStyle = New AFTComboBox
         Me.Label5 = New System.Windows.Forms.Label
         Me.Label4 = New System.Windows.Forms.Label
         Me.btnDefault = New System.Windows.Forms.Button
@@ -310,7 +310,7 @@ Partial Class GraphFormatSeries_Form
         Me.tbLineThick.ColorBarPen = System.Drawing.SystemColors.ControlDark
         Me.tbLineThick.ColorElapsedInner = System.Drawing.Color.LawnGreen
         Me.tbLineThick.ColorElapsedOuter = System.Drawing.Color.LimeGreen
-        Me.tbLineThick.ColorScheme = RENVEVIATrackBar.ColorSchemes.RENVEVIAGreen
+        Me.tbLineThick.ColorScheme = AFTTrackBar.ColorSchemes.AFTGreen
         Me.tbLineThick.ColorThumbInner = System.Drawing.SystemColors.ControlLight
         Me.tbLineThick.ColorThumbOuter = System.Drawing.SystemColors.Control
         Me.tbLineThick.ColorThumbPen = System.Drawing.SystemColors.ControlDarkDark
@@ -449,7 +449,7 @@ Partial Class GraphFormatSeries_Form
     Friend WithEvents BtnCancel As System.Windows.Forms.Button
     Friend WithEvents btnOK As System.Windows.Forms.Button
     Friend WithEvents GraphFmtUC1 As GraphFormat_UC
-    Friend WithEvents pnlSep As RENVEVIAPanel
+    Friend WithEvents pnlSep As AFTPanel
     Friend WithEvents pnlPalette As System.Windows.Forms.Panel
     Friend WithEvents btnOKPalette As System.Windows.Forms.Button
     Friend WithEvents btnCancelPalette As System.Windows.Forms.Button
@@ -462,11 +462,11 @@ Partial Class GraphFormatSeries_Form
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents lblSeries As System.Windows.Forms.Label
     Friend WithEvents Panel3 As System.Windows.Forms.Panel
-    Friend WithEvents cmbLineStyle As RENVEVIAComboBox
-    Friend WithEvents tbLineThick As RENVEVIATrackBar
+    Friend WithEvents cmbLineStyle As AFTComboBox
+    Friend WithEvents tbLineThick As AFTTrackBar
     Friend WithEvents lblLineThick As System.Windows.Forms.Label
     Friend WithEvents chkShowMarker As System.Windows.Forms.CheckBox
-    Friend WithEvents cmbShapeStyle As RENVEVIAComboBox
+    Friend WithEvents cmbShapeStyle As AFTComboBox
     Friend WithEvents Label4 As System.Windows.Forms.Label
     Friend WithEvents lblMarker As System.Windows.Forms.Label
     Friend WithEvents Label6 As System.Windows.Forms.Label

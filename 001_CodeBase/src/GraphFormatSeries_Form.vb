@@ -44,10 +44,10 @@ Friend Class GraphFormatSeries_Form
         Me.cmbLineStyle.BindEnum(GetType(DashStyle))
         ' After this removal, list positions no longer line up with positions in the bound enum.
         ' SelectedIndex 1 elsewhere means the second item that remains.
-        Me.cmbLineStyle.RENVEVIAList.RemoveAt(0)   'remove 1st item because it's 0.000 inch
+        Me.cmbLineStyle.AFTList.RemoveAt(0)   'remove 1st item because it's 0.000 inch
         Me.cmbShapeStyle.SelectedIndex = 0
         Me.tbLineThick.Value = 1
-        Me.cmbShapeStyle.RENVEVIAListSetSelectedItem("Circle", True)
+        Me.cmbShapeStyle.AFTListSetSelectedItem("Circle", True)
         Me.chkShowMarker.Checked = False
 
         ' The hidden palette buttons are replaced by btnOKPalette and btnCancelPalette on

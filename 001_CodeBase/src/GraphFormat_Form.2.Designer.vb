@@ -35,22 +35,22 @@ Partial Class GraphFormat_Form
     Friend WithEvents pnlTitle As Panel
     Friend WithEvents txtHeader As TextBox
     Friend WithEvents Label26 As Label
-    Friend WithEvents tbHHeader As RENVEVIATrackBar
+    Friend WithEvents tbHHeader As AFTTrackBar
     Friend WithEvents lH As Label
     Friend WithEvents pnlX As Panel
     Friend WithEvents txtX As TextBox
     Friend WithEvents Label27 As Label
-    Friend WithEvents tbHX As RENVEVIATrackBar
+    Friend WithEvents tbHX As AFTTrackBar
     Friend WithEvents lX As Label
     Friend WithEvents Panel4 As Panel
     Friend WithEvents txtY As TextBox
     Friend WithEvents Label28 As Label
-    Friend WithEvents tbHY As RENVEVIATrackBar
+    Friend WithEvents tbHY As AFTTrackBar
     Friend WithEvents lYL As Label
     Friend WithEvents pnlY2 As Panel
     Friend WithEvents txtY2 As TextBox
     Friend WithEvents Label29 As Label
-    Friend WithEvents tbHY2 As RENVEVIATrackBar
+    Friend WithEvents tbHY2 As AFTTrackBar
     Friend WithEvents lYR As Label
     Friend WithEvents Panel8 As Panel
     Friend WithEvents Label6 As Label

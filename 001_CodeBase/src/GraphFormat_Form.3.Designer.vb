@@ -22,7 +22,7 @@ Partial Class GraphFormat_Form
     Friend WithEvents pnlfont As System.Windows.Forms.Panel
     Friend WithEvents Panel9 As System.Windows.Forms.Panel
     Friend WithEvents Label30 As System.Windows.Forms.Label
-    Friend WithEvents tbL As CodeBase.RENVEVIATrackBar
+    Friend WithEvents tbL As CodeBase.AFTTrackBar
     Friend WithEvents lL As System.Windows.Forms.Label
     Private WithEvents ToolTip1 As System.Windows.Forms.ToolTip
     Private WithEvents ErrorProvider1 As System.Windows.Forms.ErrorProvider

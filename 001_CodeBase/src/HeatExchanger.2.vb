@@ -15,7 +15,7 @@ Partial Friend Class HeatExchanger
     ''' value goes into column 0 under a fixed header number, and values with no units or data show
     ''' as Unspecified.
     ''' </summary>
-    Function FillJctTypeGrid(ByRef GEGrid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic, ByRef Parent As CodeBase.JunctionCommon)
+    Function FillJctTypeGrid(ByRef GEGrid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic, ByRef Parent As CodeBase.CJctCommon)
         ' Errors are suppressed only in EXE_Mode. There, a failing row is skipped and filling
         ' carries on. In any other mode the error stops the fill, and the rows added so far stay
         ' in the grid.

@@ -266,7 +266,7 @@ Partial Friend Class HeatExchanger
     ''' Returns True when there is nothing to check or no problem is found. The two early returns
     ''' before ErrorMessage is cleared leave the caller's ErrorMessage unchanged.
     ''' </summary>
-    Public Function SteadyTransientConsistent(ByRef ParentObj As JunctionCommon, ByRef ErrorMessage As String, Optional ByVal ReturnIssuesOnly As Boolean = False) As Boolean
+    Public Function SteadyTransientConsistent(ByRef ParentObj As CJctCommon, ByRef ErrorMessage As String, Optional ByVal ReturnIssuesOnly As Boolean = False) As Boolean
 
         If Not ShowTransientFeatures() Then Return True
 

@@ -292,7 +292,7 @@ Partial Friend Class HeatExchanger
 
         End Set
     End Property
-    Public ReadOnly Property HexTubeObj() As Pipe_Cls
+    Public ReadOnly Property HexTubeObj() As CPipe
         Get
             If EXE_Mode Then On Error Resume Next
             HexTubeObj = mvarHexTubeObj

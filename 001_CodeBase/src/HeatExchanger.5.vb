@@ -11,7 +11,7 @@ Partial Friend Class HeatExchanger
 	''' same number of cells on every branch so copied columns line up: two for value and unit, four
 	''' for ID 104, five for ID 105. IDs 133–140 add nothing while transient features are hidden.
 	''' </summary>
-	Public Sub FillJctTypeMDGrid(ByRef ParentObj As JunctionCommon, ByRef ParamNum As Integer, ByRef ClipSB As System.Text.StringBuilder)
+	Public Sub FillJctTypeMDGrid(ByRef ParentObj As CJctCommon, ByRef ParamNum As Integer, ByRef ClipSB As System.Text.StringBuilder)
 		' When EXE_Mode is set, a runtime error inside a case is skipped and the row keeps the
 		' cells already appended; otherwise the error reaches the caller.
 		If EXE_Mode Then On Error Resume Next
@@ -323,7 +323,7 @@ Partial Friend Class HeatExchanger
 	''' the text. A branch that reaches no Return yields Nothing. Every transient ID (133–140) also
 	''' yields Nothing while transient features are hidden.
 	''' </summary>
-	Public Function GetMDParameterValue(ByVal ParentJct As JunctionCommon, ByVal ModelDataID As Integer) As Object
+	Public Function GetMDParameterValue(ByVal ParentJct As CJctCommon, ByVal ModelDataID As Integer) As Object
 		Select Case ModelDataID											'get parameter data
 			Case 106 'Heat Exchanger Type
 				Return HeatExchTypeText(HexType)

@@ -312,12 +312,12 @@ Partial Friend Class HeatExchanger
         Return (MDParamIndex(iMDParam) > 0)
     End Function
 
-    Friend Sub SelectJctTypeMDParamsInListBox(ByVal LocalList As RENVEVIACheckedListBox)
+    Friend Sub SelectJctTypeMDParamsInListBox(ByVal LocalList As AFTCheckedListBox)
         With LocalList
-            For X As Integer = 0 To .RENVEVIAList.Count - 1
+            For X As Integer = 0 To .AFTList.Count - 1
                 ' Every item is set explicitly, so items that are not in the selected list are
                 ' unchecked rather than left as they were.
-                .SetItemChecked(X, JctTypeMDParamIsSelected(LocalList.RENVEVIAList(X).Value))
+                .SetItemChecked(X, JctTypeMDParamIsSelected(LocalList.AFTList(X).Value))
             Next X
         End With
     End Sub

@@ -250,7 +250,7 @@ Partial Friend Class HeatExchanger
         'Setup the tube object
         mvarHexTubeObj = Nothing
         If LossType = 4 Then
-            mvarHexTubeObj = New Pipe_Cls
+            mvarHexTubeObj = New CPipe
             With mvarHexTubeObj
                 .ThisIsATempObj = True
                 .Geometry = 0

@@ -225,7 +225,7 @@ Partial Friend Class HeatExchanger
     ''' condition and sizing level. TypeFlag = 2 is the full listing, which also shows unspecified
     ''' and default entries; other values show only entries that are set.
     ''' </summary>
-    Public Function FillJctTypePopUp(ByVal TypeFlag As Integer, ByRef Parent As JunctionCommon)
+    Public Function FillJctTypePopUp(ByVal TypeFlag As Integer, ByRef Parent As CJctCommon)
         'purp: this fills the junction type popup messages
         Dim MonsterString As String
         Dim TimeString As String

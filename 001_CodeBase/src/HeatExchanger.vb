@@ -172,7 +172,7 @@ Partial Friend Class HeatExchanger
     Private mvarNumPropDefs As Integer
     Private mvarPropDefString() As String
     Private mvarPropDefStatus() As Integer
-    Private mvarHexTubeObj As Pipe_Cls
+    Private mvarHexTubeObj As CPipe
 
     Private lossMultDiamUnitFactor As Single
 
@@ -218,12 +218,12 @@ Partial Friend Class HeatExchanger
     ''' them from SourceJct's HeatExchanger. Shared items such as HexType can be set by several
     ''' ticked rows. The last row processed wins.
     ''' </summary>
-    Public Function CopyJctTypeDataFromGrid(ByRef SourceJct As JunctionCommon, ByRef GEGrid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic) As Boolean
+    Public Function CopyJctTypeDataFromGrid(ByRef SourceJct As CJctCommon, ByRef GEGrid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic) As Boolean
         'maintains a list of default values for heat exchanger properties
         'passed a junction object and grid reference
         'copies only those values associated with the type of heat exchanger to be copied
-        'calls onto the JunctionCommon copy function that copies data common to all junctionTypes
-        'SourceJct: JunctionCommon type object that represents the properties of a junction
+        'calls onto the CJctCommon copy function that copies data common to all junctionTypes
+        'SourceJct: CJctCommon type object that represents the properties of a junction
         'gegrid : reference to a C1.Win.C1FlexGrid.Classic.C1FlexGridClassic object that holds the values associated with the listTypes
         If EXE_Mode Then
             ' In EXE_Mode a failing statement is skipped and the copy goes on to the next

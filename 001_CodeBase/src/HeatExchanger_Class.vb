@@ -36,7 +36,7 @@ Partial Class HeatExchanger
     ''' events and tube data. It then defaults the loss type and recalculates the base area and,
     ''' when attached to a parent, the loss factor.
     ''' </summary>
-    Public Sub CopyJctTypeFrom(ByRef OtherJct As JunctionCommon,
+    Public Sub CopyJctTypeFrom(ByRef OtherJct As CJctCommon,
                            Optional ByRef CopyLevel As Integer = 0)
 
         Dim i As Integer
@@ -226,7 +226,7 @@ Partial Class HeatExchanger
     ''' True only for exactly two pipes with opposite-signed numbers and a nonzero first pipe. Also
     ''' appends a "Pipe Connections" status entry.
     ''' </summary>
-    Public Function JctConnectionsOK(ByRef Parent As JunctionCommon) As Boolean
+    Public Function JctConnectionsOK(ByRef Parent As CJctCommon) As Boolean
 
         JctConnectionsOK = True
 
@@ -271,7 +271,7 @@ Partial Class HeatExchanger
     ''' fails. The checks cover the loss data, tube data, reference density, heat transfer inputs,
     ''' base area, thermal link and transient events.
     ''' </summary>
-    Public Function JctPropertiesOK(ByRef Parent As JunctionCommon, ByRef AllowExtendedResults As Boolean) As Boolean
+    Public Function JctPropertiesOK(ByRef Parent As CJctCommon, ByRef AllowExtendedResults As Boolean) As Boolean
 
         Dim TestFlag As Boolean
 

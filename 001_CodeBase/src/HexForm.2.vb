@@ -15,12 +15,12 @@ Partial Friend Class HexForm
     Public WithEvents BTN_DAAll As System.Windows.Forms.Button
     Public WithEvents BTN_DANone As System.Windows.Forms.Button
     Public WithEvents BTN_DAManager As System.Windows.Forms.Button
-    Public WithEvents LST_DesignAlerts As RENVEVIACheckedListBox
+    Public WithEvents LST_DesignAlerts As AFTCheckedListBox
     '===============================================================================================
     '= Interface properties and functions used by common code
     '===============================================================================================
 
-    Public ReadOnly Property cCMB_CustomList() As RENVEVIAComboBox Implements iCommonJunctionForm.cCMB_CustomList
+    Public ReadOnly Property cCMB_CustomList() As AFTComboBox Implements iCommonJunctionForm.cCMB_CustomList
         Get
             ' These properties hand the form's own controls to shared junction code. Returning a
             ' different control would change what that code reads and writes.
@@ -28,7 +28,7 @@ Partial Friend Class HexForm
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_Name() As RENVEVIAComboBox Implements iCommonJunctionForm.cCMB_Name
+    Public ReadOnly Property cCMB_Name() As AFTComboBox Implements iCommonJunctionForm.cCMB_Name
         Get
             cCMB_Name = CMB_Name
         End Get
@@ -91,25 +91,25 @@ Partial Friend Class HexForm
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_ElevationUnits() As RENVEVIAComboBox Implements iCommonJunctionForm.cCMB_ElevationUnits
+    Public ReadOnly Property cCMB_ElevationUnits() As AFTComboBox Implements iCommonJunctionForm.cCMB_ElevationUnits
         Get
             cCMB_ElevationUnits = CMB_ElevationUnits
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_IconSize() As RENVEVIAComboBox Implements iCommonJunctionForm.cCMB_IconSize
+    Public ReadOnly Property cCMB_IconSize() As AFTComboBox Implements iCommonJunctionForm.cCMB_IconSize
         Get
             cCMB_IconSize = CMB_IconSize
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_InitialPressureUnits() As RENVEVIAComboBox Implements iCommonJunctionForm.cCMB_InitialPressureUnits
+    Public ReadOnly Property cCMB_InitialPressureUnits() As AFTComboBox Implements iCommonJunctionForm.cCMB_InitialPressureUnits
         Get
             cCMB_InitialPressureUnits = CMB_InitialPressureUnits
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_InitialTemperatureUnits() As RENVEVIAComboBox Implements iCommonJunctionForm.cCMB_InitialTemperatureUnits
+    Public ReadOnly Property cCMB_InitialTemperatureUnits() As AFTComboBox Implements iCommonJunctionForm.cCMB_InitialTemperatureUnits
         Get
             cCMB_InitialTemperatureUnits = CMB_InitialTemperatureUnits
         End Get
@@ -246,7 +246,7 @@ Partial Friend Class HexForm
     End Property
 
 
-    Public ReadOnly Property cCMB_BaseAreaType() As RENVEVIAComboBox Implements iCommonJunctionForm.cCMB_BaseAreaType
+    Public ReadOnly Property cCMB_BaseAreaType() As AFTComboBox Implements iCommonJunctionForm.cCMB_BaseAreaType
         Get
             cCMB_BaseAreaType = CMB_BaseAreaType
         End Get
@@ -259,7 +259,7 @@ Partial Friend Class HexForm
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_UserBaseAreaUnits() As RENVEVIAComboBox Implements iCommonJunctionForm.cCMB_UserBaseAreaUnits
+    Public ReadOnly Property cCMB_UserBaseAreaUnits() As AFTComboBox Implements iCommonJunctionForm.cCMB_UserBaseAreaUnits
         Get
             cCMB_UserBaseAreaUnits = CMB_UserBaseAreaUnits
         End Get
@@ -373,11 +373,11 @@ Partial Friend Class HexForm
         End Get
     End Property
 
-    Public Property cCMB_MultiplierDiameterUnits() As RENVEVIAComboBox Implements iSpecWinOptimization.cCMB_MultiplierDiameterUnits
+    Public Property cCMB_MultiplierDiameterUnits() As AFTComboBox Implements iSpecWinOptimization.cCMB_MultiplierDiameterUnits
         Get
             cCMB_MultiplierDiameterUnits = CMB_MultiplierDiameterUnits
         End Get
-        Set(ByVal Value As RENVEVIAComboBox)
+        Set(ByVal Value As AFTComboBox)
             ' Assigning here replaces the form's own combo box field, not just the value shown.
             CMB_MultiplierDiameterUnits = Value
         End Set
@@ -487,7 +487,7 @@ Partial Friend Class HexForm
         End If
 
         ' One tab stop at 50 lines up the tab-separated columns in the costs list.
-        TabStops = CommonControls.SetTabStopsInRENVEVIAListBox(LST_CostsInfo, New Integer() {50})
+        TabStops = CommonControls.SetTabStopsInAFTListBox(LST_CostsInfo, New Integer() {50})
 
         JUNCTION.SetDefaultGraphStyle(GRA_Curve)
 

@@ -20,7 +20,7 @@ Partial Class HexForm
 
     Public WithEvents TIM_ButtonFlash As System.Windows.Forms.Timer
     Public WithEvents TXT_Elevation As System.Windows.Forms.TextBox
-    Public WithEvents CMB_ElevationUnits As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_ElevationUnits As CodeBase.AFTComboBox
     Public WithEvents TXT_ElevationOut As System.Windows.Forms.TextBox
     Public WithEvents CHK_ElevationSame As System.Windows.Forms.CheckBox
     Public WithEvents LBL_ElevationIn As System.Windows.Forms.Label
@@ -31,30 +31,30 @@ Partial Class HexForm
     Public WithEvents LBL_DownstreamPipe As System.Windows.Forms.Label
     Public WithEvents LBL_UpstreamPipe As System.Windows.Forms.Label
     Public WithEvents FRM_Pipes As System.Windows.Forms.GroupBox
-    Public WithEvents CMB_SameAs As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_SameAs As CodeBase.AFTComboBox
     Public WithEvents BTN_Jump As System.Windows.Forms.Button
-    Public WithEvents CMB_Name As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_Name As CodeBase.AFTComboBox
     Public WithEvents BTN_OK As System.Windows.Forms.Button
     Public WithEvents BTN_Cancel As System.Windows.Forms.Button
     Public WithEvents BTN_Help As System.Windows.Forms.Button
     Public WithEvents TXT_JctNumber As System.Windows.Forms.TextBox
-    Public WithEvents CMB_CustomList As CodeBase.RENVEVIAComboBox
-    Public WithEvents CMB_BaseAreaType As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_CustomList As CodeBase.AFTComboBox
+    Public WithEvents CMB_BaseAreaType As CodeBase.AFTComboBox
     Public WithEvents TXT_UserBaseArea As System.Windows.Forms.TextBox
-    Public WithEvents CMB_UserBaseAreaUnits As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_UserBaseAreaUnits As CodeBase.AFTComboBox
     Public WithEvents FRM_BaseAreaType As System.Windows.Forms.GroupBox
     Public WithEvents BTN_Constants As System.Windows.Forms.Button
     Public WithEvents OPT_Loss_KConstant As System.Windows.Forms.RadioButton
     Public WithEvents OPT_Loss_ResistanceCurve As System.Windows.Forms.RadioButton
     Public WithEvents OPT_Loss_TubeConfiguration As System.Windows.Forms.RadioButton
     Public WithEvents FRM_LossModel As System.Windows.Forms.GroupBox
-    Public WithEvents CMB_Material As CodeBase.RENVEVIAComboBox
-    Public WithEvents CMB_Size As CodeBase.RENVEVIAComboBox
-    Public WithEvents CMB_Type As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_Material As CodeBase.AFTComboBox
+    Public WithEvents CMB_Size As CodeBase.AFTComboBox
+    Public WithEvents CMB_Type As CodeBase.AFTComboBox
     Public WithEvents TXT_InnerDiameter As System.Windows.Forms.TextBox
-    Public WithEvents CMB_InnerDiameterUnits As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_InnerDiameterUnits As CodeBase.AFTComboBox
     Public WithEvents TXT_Length As System.Windows.Forms.TextBox
-    Public WithEvents CMB_LengthUnits As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_LengthUnits As CodeBase.AFTComboBox
     Public WithEvents TXT_NumTubes As System.Windows.Forms.TextBox
     Public WithEvents TXT_NumPasses As System.Windows.Forms.TextBox
     Public WithEvents TXT_PctBlocked As System.Windows.Forms.TextBox
@@ -75,6 +75,6 @@ Partial Class HexForm
     Public WithEvents LBL_Percent As System.Windows.Forms.Label
     Public WithEvents FRM_TubeMaterial As System.Windows.Forms.GroupBox
     Public WithEvents OPT_FrictionDatabase_Unspecified As System.Windows.Forms.RadioButton
-    Public WithEvents CMB_FrictionDatabase As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_FrictionDatabase As CodeBase.AFTComboBox
     Public WithEvents OPT_FrictionDatabase_Database As System.Windows.Forms.RadioButton
 End Class

@@ -28,7 +28,7 @@
     Public WithEvents IMG_Msgbox As System.Windows.Forms.PictureBox
     Public WithEvents FRM_QuestionControls As System.Windows.Forms.Panel
     Public WithEvents BTN_Help As System.Windows.Forms.Button
-    Public WithEvents LST_Info As RENVEVIAListBox
+    Public WithEvents LST_Info As AFTListBox
     Public WithEvents BTN_Close As System.Windows.Forms.Button
     Public WithEvents BTN_Copy As System.Windows.Forms.Button
     Public WithEvents BTN_File As System.Windows.Forms.Button
@@ -47,13 +47,13 @@
         Me.FRM_InfoControls = New System.Windows.Forms.Panel
         Me.LBL_Header = New System.Windows.Forms.Label
         Me.BTN_No = New System.Windows.Forms.Button
-        Me.LST_Info = New RENVEVIAListBox
-        Me.PNL_SecondayButtons = New RENVEVIAPanel
+        Me.LST_Info = New AFTListBox
+        Me.PNL_SecondayButtons = New AFTPanel
         Me.BTN_Help = New System.Windows.Forms.Button
         Me.BTN_File = New System.Windows.Forms.Button
         Me.BTN_Copy = New System.Windows.Forms.Button
         Me.BTN_Close = New System.Windows.Forms.Button
-        Me.PNL_YesNoOkCancel = New RENVEVIAPanel
+        Me.PNL_YesNoOkCancel = New AFTPanel
         Me.BTN_Yes = New System.Windows.Forms.Button
         Me.BTN_OK = New System.Windows.Forms.Button
         Me.BTN_Cancel = New System.Windows.Forms.Button
@@ -331,6 +331,6 @@
 
     End Sub
 #End Region
-    Friend WithEvents PNL_SecondayButtons As RENVEVIAPanel
-    Friend WithEvents PNL_YesNoOkCancel As RENVEVIAPanel
+    Friend WithEvents PNL_SecondayButtons As AFTPanel
+    Friend WithEvents PNL_YesNoOkCancel As AFTPanel
 End Class

@@ -36,8 +36,8 @@ Friend Class InfoForm
             AddStringToBatchErrorArray(BatchErrorArrayString)
             ' Lines go out in list order after the header label, each with the same prefix, so in
             ' tabbed mode every line sits one tab under the caption.
-            For I = 0 To .RENVEVIAList.Count - 1 'NumLines
-                BatchErrorArrayString = Tabs & Me.LST_Info.RENVEVIAList(I).Name
+            For I = 0 To .AFTList.Count - 1 'NumLines
+                BatchErrorArrayString = Tabs & Me.LST_Info.AFTList(I).Name
                 AddStringToBatchErrorArray(BatchErrorArrayString)
             Next I
         End With
@@ -130,14 +130,14 @@ Friend Class InfoForm
         System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
         With LST_Info
             ' An empty list leaves the clipboard as it was.
-            If .RENVEVIAList.Count = 0 Then
+            If .AFTList.Count = 0 Then
                 'do nothing
             Else
-                InfoString = LST_Info.RENVEVIAList(0).Name
-                For I = 1 To .RENVEVIAList.Count - 1
+                InfoString = LST_Info.AFTList(0).Name
+                For I = 1 To .AFTList.Count - 1
                     ' Lines are joined with CR LF and have no trailing newline; unlike the saved
                     ' file, the copy has no header.
-                    InfoString = InfoString & Chr(13) & Chr(10) & LST_Info.RENVEVIAList(I).Name
+                    InfoString = InfoString & Chr(13) & Chr(10) & LST_Info.AFTList(I).Name
                 Next
                 My.Computer.Clipboard.Clear()
                 My.Computer.Clipboard.SetText(InfoString)
@@ -172,8 +172,8 @@ Friend Class InfoForm
         With LST_Info
             PrintLine(FileNum, LBL_Header.Text)
             PrintLine(FileNum, "")
-            For I = 0 To .RENVEVIAList.Count - 1 'NumLines
-                PrintLine(FileNum, LST_Info.RENVEVIAList(I).Name)
+            For I = 0 To .AFTList.Count - 1 'NumLines
+                PrintLine(FileNum, LST_Info.AFTList(I).Name)
             Next I
         End With  'LST_Info
         FileClose(FileNum)
@@ -410,7 +410,7 @@ Friend Class InfoForm
             ' The array is read from index 1 to NumLines; index 0 is never read, and a NumLines of
             ' 0 adds nothing.
             For I = 1 To NumLines
-                .RENVEVIAListAdd((DataString(I)), True)
+                .AFTListAdd((DataString(I)), True)
             Next I
             .BindEnd()
         End With 'LST_Info
@@ -422,7 +422,7 @@ Friend Class InfoForm
         With LST_Info
             If ClearList Then .BindStart()
             For Each s In DataString
-                .RENVEVIAListAdd(s, True)
+                .AFTListAdd(s, True)
             Next
             .BindEnd()
         End With 'LST_Info
@@ -434,7 +434,7 @@ Friend Class InfoForm
         With LST_Info
             If ClearList Then .BindStart()
             For I = 1 To NumLines
-                .RENVEVIAListAdd(DataString(I), True)
+                .AFTListAdd(DataString(I), True)
             Next I
             .BindEnd()
         End With 'LST_Info
@@ -446,7 +446,7 @@ Friend Class InfoForm
         With LST_Info
             If ClearList Then .BindStart()
             For I = 1 To NumLines
-                .RENVEVIAListAdd(DataString(I), True)
+                .AFTListAdd(DataString(I), True)
             Next I
             .BindEnd()
         End With 'LST_Info

@@ -55,7 +55,7 @@ Partial Class InputForm
         Me.AlertTextSeparator = New C1.Win.C1Ribbon.RibbonSeparator()
         Me.RibbonButton1 = New C1.Win.C1Ribbon.RibbonButton()
         Me.tb_ZoomGlobalTrack = New C1.Win.C1Ribbon.RibbonTrackBar()
-        Me.pnlTabs = New CodeBase.RENVEVIAPanel()
+        Me.pnlTabs = New CodeBase.AFTPanel()
         Me.P3 = New CodeBase.RENVEVIAPanelXpand()
         Me.TAB_MDJunctions = New C1.Win.C1Command.C1DockingTab()
         Me.TAB_FirstTab = New C1.Win.C1Command.C1DockingTabPage()
@@ -73,7 +73,7 @@ Partial Class InputForm
         Me.TAB_General = New C1.Win.C1Command.C1DockingTabPage()
         Me.TAB_Notes = New C1.Win.C1Command.C1DockingTabPage()
         Me.RenveviaListCopy1 = New CodeBase.RENVEVIAListCopy()
-        Me.RenveviaLabelPoweredBy1 = New CodeBase.RENVEVIALabelPoweredBy()
+        Me.RenveviaLabelPoweredBy1 = New CodeBase.AFTLabelPoweredBy()
         Me.Panel1.SuspendLayout()
         CType(Me.GRD_ForcePairs, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.GRD_PipeElevation, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -396,7 +396,7 @@ Partial Class InputForm
         Me.pnlTabs.Controls.Add(Me.P2)
         Me.pnlTabs.Controls.Add(Me.s1)
         Me.pnlTabs.Controls.Add(Me.P1)
-        Me.pnlTabs.FrameStyle = CodeBase.RENVEVIAPanel.FrameStyleEnum.PictureFrame
+        Me.pnlTabs.FrameStyle = CodeBase.AFTPanel.FrameStyleEnum.PictureFrame
         Me.pnlTabs.GradientAngle = 90.0!
         Me.pnlTabs.GradientButtonHoverDark = System.Drawing.SystemColors.Control
         Me.pnlTabs.GradientButtonHoverLight = System.Drawing.SystemColors.Control
@@ -705,7 +705,7 @@ Partial Class InputForm
     Friend WithEvents lbltop As System.Windows.Forms.Label
     Friend WithEvents lblmid As System.Windows.Forms.Label
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
-    Friend WithEvents pnlTabs As RENVEVIAPanel
+    Friend WithEvents pnlTabs As AFTPanel
     Friend WithEvents s2 As System.Windows.Forms.Splitter
     Friend WithEvents P2 As RENVEVIAPanelXpand
     Friend WithEvents P3 As RENVEVIAPanelXpand
@@ -722,6 +722,6 @@ Partial Class InputForm
     Public WithEvents GRD_ForcePairs As RENVEVIAGrid
     Friend WithEvents BTN_AlertText As C1.Win.C1Ribbon.RibbonButton
     Friend WithEvents AlertTextSeparator As C1.Win.C1Ribbon.RibbonSeparator
-    Friend WithEvents RenveviaLabelPoweredBy1 As CodeBase.RENVEVIALabelPoweredBy
+    Friend WithEvents RenveviaLabelPoweredBy1 As CodeBase.AFTLabelPoweredBy
 
 End Class

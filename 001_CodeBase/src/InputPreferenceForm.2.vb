@@ -30,9 +30,9 @@ Partial Friend Class InputPreferenceForm
 		Me.TAB_Parameters = New C1.Win.C1Command.C1DockingTabPage
 		Me._FRM_TabFolder_0 = New System.Windows.Forms.Panel
 		Me.BTN_SetCommon = New System.Windows.Forms.Button
-		Me.LST_PipeInputs = New RENVEVIACheckedListBox
-		Me.LST_JctInputs = New RENVEVIACheckedListBox
-		Me.CMB_JunctionTypes = New RENVEVIAComboBox
+		Me.LST_PipeInputs = New AFTCheckedListBox
+		Me.LST_JctInputs = New AFTCheckedListBox
+		Me.CMB_JunctionTypes = New AFTComboBox
 		Me.BTN_SelectJctParameters_None = New System.Windows.Forms.Button
 		Me.BTN_SelectJctParameters_All = New System.Windows.Forms.Button
 		Me.BTN_SelectPipeParameters_All = New System.Windows.Forms.Button
@@ -44,12 +44,12 @@ Partial Friend Class InputPreferenceForm
 		Me.TAB_ShowSelected = New C1.Win.C1Command.C1DockingTabPage
 		Me._FRM_TabFolder_1 = New System.Windows.Forms.Panel
 		Me.FRA_ShowJcts = New System.Windows.Forms.GroupBox
-		Me.LST_ShowJcts = New RENVEVIAListBox
+		Me.LST_ShowJcts = New AFTListBox
 		Me.BTN_SelectJcts_Invert = New System.Windows.Forms.Button
 		Me.BTN_SelectJcts_All = New System.Windows.Forms.Button
 		Me.BTN_SelectJcts_None = New System.Windows.Forms.Button
 		Me.FRA_ShowPipes = New System.Windows.Forms.GroupBox
-		Me.LST_ShowPipes = New RENVEVIAListBox
+		Me.LST_ShowPipes = New AFTListBox
 		Me.BTN_SelectPipes_Invert = New System.Windows.Forms.Button
 		Me.BTN_SelectPipes_All = New System.Windows.Forms.Button
 		Me.BTN_SelectPipes_None = New System.Windows.Forms.Button
@@ -63,7 +63,7 @@ Partial Friend Class InputPreferenceForm
 		Me.FRM_DataChange = New System.Windows.Forms.GroupBox
 		Me.GRD_DataChangeFormat = New RENVEVIAGrid
 		Me.BTN_SelectHighlightColor = New System.Windows.Forms.Button
-		Me.CMB_DataChangeType = New RENVEVIAComboBox
+		Me.CMB_DataChangeType = New AFTComboBox
 		Me.LBL_DataChangeType = New System.Windows.Forms.Label
 		Me.BTN_ChangeColor = New System.Windows.Forms.Button
 		Me.FRM_DisplayType = New System.Windows.Forms.GroupBox

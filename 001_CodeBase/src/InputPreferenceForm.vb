@@ -48,9 +48,9 @@ Partial Friend Class InputPreferenceForm
     Public WithEvents BTN_SaveControlFormat As System.Windows.Forms.Button
     Public WithEvents CHK_DB As System.Windows.Forms.CheckBox
     Public WithEvents BTN_SetCommon As System.Windows.Forms.Button
-    Public WithEvents LST_PipeInputs As CodeBase.RENVEVIACheckedListBox
-    Public WithEvents LST_JctInputs As CodeBase.RENVEVIACheckedListBox
-    Public WithEvents CMB_JunctionTypes As CodeBase.RENVEVIAComboBox
+    Public WithEvents LST_PipeInputs As CodeBase.AFTCheckedListBox
+    Public WithEvents LST_JctInputs As CodeBase.AFTCheckedListBox
+    Public WithEvents CMB_JunctionTypes As CodeBase.AFTComboBox
     Public WithEvents BTN_SelectJctParameters_None As System.Windows.Forms.Button
     Public WithEvents BTN_SelectJctParameters_All As System.Windows.Forms.Button
     Public WithEvents BTN_SelectPipeParameters_All As System.Windows.Forms.Button
@@ -61,7 +61,7 @@ Partial Friend Class InputPreferenceForm
     Public WithEvents LBL_JctInputs As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_0 As System.Windows.Forms.Panel
     Public WithEvents TAB_Parameters As C1.Win.C1Command.C1DockingTabPage
-    Public WithEvents LST_ShowJcts As CodeBase.RENVEVIAListBox
+    Public WithEvents LST_ShowJcts As CodeBase.AFTListBox
     Public WithEvents BTN_SelectJcts_Workspace As System.Windows.Forms.Button
     Public WithEvents BTN_SelectJcts_Invert As System.Windows.Forms.Button
     Public WithEvents BTN_SelectSpecialJcts As System.Windows.Forms.Button

@@ -75,7 +75,7 @@ Partial Module JUNCTION
     '   SUMMARY OF COSTS / CONSTRAINTS
     '**********************************
 
-    Sub FillJctCostInfo(ByRef LocalList As RENVEVIAListBox, ByRef LocalJctObj As CJctCommon)
+    Sub FillJctCostInfo(ByRef LocalList As AFTListBox, ByRef LocalJctObj As CJctCommon)
 
         Dim DBIndex, i As Integer
         Dim CostMultUnitString, DecimalString As String
@@ -93,7 +93,7 @@ Partial Module JUNCTION
                 ' this one notice and no cost details follow.
                 If Optimization.OptimizationData.ObjectiveCategory <> optobjCategoryEnum.optobjCatMonetary Then
 
-                    LocalList.RENVEVIAListAdd("***** Engineering Parameters Calculated Internally *****", -1)
+                    LocalList.AFTListAdd("***** Engineering Parameters Calculated Internally *****", -1)
 
                     Exit Sub
 
@@ -105,11 +105,11 @@ Partial Module JUNCTION
 
             If ShowFullCostInfo Then
 
-                LocalList.RENVEVIAListAdd("=== COST DATABASES USED ===", -1)
+                LocalList.AFTListAdd("=== COST DATABASES USED ===", -1)
 
                 If .IsAllCostDBsSelected() Then
 
-                    LocalList.RENVEVIAListAdd("All connected cost databases", -1)
+                    LocalList.AFTListAdd("All connected cost databases", -1)
 
                 Else
 
@@ -121,12 +121,12 @@ Partial Module JUNCTION
                             ' Cost databases are checked on field 11. The energy section checks
                             ' field 15.
                             If DatabaseObj(DBIndex).IsDBFieldConnected(11) Then
-                                LocalList.RENVEVIAListAdd("#" & ToSTR(i) & " - " & .CostDBDesc(i), -1)
+                                LocalList.AFTListAdd("#" & ToSTR(i) & " - " & .CostDBDesc(i), -1)
                             Else
-                                LocalList.RENVEVIAListAdd("#" & ToSTR(i) & " - " & .CostDBDesc(i) & " (field disconnected)", -1)
+                                LocalList.AFTListAdd("#" & ToSTR(i) & " - " & .CostDBDesc(i) & " (field disconnected)", -1)
                             End If
                         Else
-                            LocalList.RENVEVIAListAdd("#" & ToSTR(i) & " - " & .CostDBDesc(i) & " (disconnected)", -1)
+                            LocalList.AFTListAdd("#" & ToSTR(i) & " - " & .CostDBDesc(i) & " (disconnected)", -1)
                         End If
                     Next i
 
@@ -140,12 +140,12 @@ Partial Module JUNCTION
 
                 ' A blank separator is added only when the cost database section was written above
                 ' it.
-                If ShowFullCostInfo Then LocalList.RENVEVIAListAdd("", -1)
-                LocalList.RENVEVIAListAdd("=== ENERGY COST DATABASES USED ===", -1)
+                If ShowFullCostInfo Then LocalList.AFTListAdd("", -1)
+                LocalList.AFTListAdd("=== ENERGY COST DATABASES USED ===", -1)
 
                 If .IsAllCostDBsSelected(True) Then
 
-                    LocalList.RENVEVIAListAdd("All connected energy cost databases", -1)
+                    LocalList.AFTListAdd("All connected energy cost databases", -1)
 
                 Else
 
@@ -153,12 +153,12 @@ Partial Module JUNCTION
                         DBIndex = GetDBIndex(.EnergyCostDBDesc(i))
                         If DBIndex > 0 Then
                             If DatabaseObj(DBIndex).IsDBFieldConnected(15) Then
-                                LocalList.RENVEVIAListAdd("#" & ToSTR(i) & " - " & .EnergyCostDBDesc(i), -1)
+                                LocalList.AFTListAdd("#" & ToSTR(i) & " - " & .EnergyCostDBDesc(i), -1)
                             Else
-                                LocalList.RENVEVIAListAdd("#" & ToSTR(i) & " - " & .EnergyCostDBDesc(i) & " (field disconnected)", -1)
+                                LocalList.AFTListAdd("#" & ToSTR(i) & " - " & .EnergyCostDBDesc(i) & " (field disconnected)", -1)
                             End If
                         Else
-                            LocalList.RENVEVIAListAdd("#" & ToSTR(i) & " - " & .EnergyCostDBDesc(i) & " (disconnected)", -1)
+                            LocalList.AFTListAdd("#" & ToSTR(i) & " - " & .EnergyCostDBDesc(i) & " (disconnected)", -1)
                         End If
                     Next i
 
@@ -181,16 +181,16 @@ Partial Module JUNCTION
                     CostMultUnitString = ""
                 End If
 
-                LocalList.RENVEVIAListAdd("", -1)
-                LocalList.RENVEVIAListAdd("=== COST MULTIPLIERS APPLIED ===", -1)
+                LocalList.AFTListAdd("", -1)
+                LocalList.AFTListAdd("=== COST MULTIPLIERS APPLIED ===", -1)
                 ' Chr(9) splits each row into a name column and a value column.
-                LocalList.RENVEVIAListAdd(GetObjectiveCostTypeName(optobjCostTypeEnum.optobjCostTypeMaterial) & Chr(9) & Format(.GetCostMult(optobjCostTypeEnum.optobjCostTypeMaterial), DecimalString) & CostMultUnitString, -1)
-                LocalList.RENVEVIAListAdd(GetObjectiveCostTypeName(optobjCostTypeEnum.optobjCostTypeInstallation) & Chr(9) & Format(.GetCostMult(optobjCostTypeEnum.optobjCostTypeInstallation), DecimalString) & CostMultUnitString, -1)
-                LocalList.RENVEVIAListAdd(GetObjectiveCostTypeName(optobjCostTypeEnum.optobjCostTypeMaintenance) & Chr(9) & Format(.GetCostMult(optobjCostTypeEnum.optobjCostTypeMaintenance), DecimalString) & CostMultUnitString, -1)
+                LocalList.AFTListAdd(GetObjectiveCostTypeName(optobjCostTypeEnum.optobjCostTypeMaterial) & Chr(9) & Format(.GetCostMult(optobjCostTypeEnum.optobjCostTypeMaterial), DecimalString) & CostMultUnitString, -1)
+                LocalList.AFTListAdd(GetObjectiveCostTypeName(optobjCostTypeEnum.optobjCostTypeInstallation) & Chr(9) & Format(.GetCostMult(optobjCostTypeEnum.optobjCostTypeInstallation), DecimalString) & CostMultUnitString, -1)
+                LocalList.AFTListAdd(GetObjectiveCostTypeName(optobjCostTypeEnum.optobjCostTypeMaintenance) & Chr(9) & Format(.GetCostMult(optobjCostTypeEnum.optobjCostTypeMaintenance), DecimalString) & CostMultUnitString, -1)
 
                 ' Only VFD junctions carry an operation multiplier.
                 If .JctType = jbasVFD Then
-                    LocalList.RENVEVIAListAdd(GetObjectiveCostTypeName(optobjCostTypeEnum.optobjCostTypeOperation) & Chr(9) & Format(.GetCostMult(optobjCostTypeEnum.optobjCostTypeOperation), DecimalString) & CostMultUnitString, -1)
+                    LocalList.AFTListAdd(GetObjectiveCostTypeName(optobjCostTypeEnum.optobjCostTypeOperation) & Chr(9) & Format(.GetCostMult(optobjCostTypeEnum.optobjCostTypeOperation), DecimalString) & CostMultUnitString, -1)
                 End If
 
             End If
@@ -203,12 +203,12 @@ Partial Module JUNCTION
                 ' for material, installation and maintenance.
                 If (.JctType = jbasVFD) Or (.JctType = jbasPIDCtrlValve) Then
 
-                    LocalList.RENVEVIAListAdd("", -1)
-                    LocalList.RENVEVIAListAdd("=== MAXIMUM COST GROUPS ===", -1)
+                    LocalList.AFTListAdd("", -1)
+                    LocalList.AFTListAdd("=== MAXIMUM COST GROUPS ===", -1)
 
-                    LocalList.RENVEVIAListAdd(GetObjectiveCostTypeName(optobjCostTypeEnum.optobjCostTypeMaterial) & Chr(9) & .GetMaxCostGroup(optobjCostTypeEnum.optobjCostTypeMaterial), -1)
-                    LocalList.RENVEVIAListAdd(GetObjectiveCostTypeName(optobjCostTypeEnum.optobjCostTypeInstallation) & Chr(9) & .GetMaxCostGroup(optobjCostTypeEnum.optobjCostTypeInstallation), -1)
-                    LocalList.RENVEVIAListAdd(GetObjectiveCostTypeName(optobjCostTypeEnum.optobjCostTypeMaintenance) & Chr(9) & .GetMaxCostGroup(optobjCostTypeEnum.optobjCostTypeMaintenance), -1)
+                    LocalList.AFTListAdd(GetObjectiveCostTypeName(optobjCostTypeEnum.optobjCostTypeMaterial) & Chr(9) & .GetMaxCostGroup(optobjCostTypeEnum.optobjCostTypeMaterial), -1)
+                    LocalList.AFTListAdd(GetObjectiveCostTypeName(optobjCostTypeEnum.optobjCostTypeInstallation) & Chr(9) & .GetMaxCostGroup(optobjCostTypeEnum.optobjCostTypeInstallation), -1)
+                    LocalList.AFTListAdd(GetObjectiveCostTypeName(optobjCostTypeEnum.optobjCostTypeMaintenance) & Chr(9) & .GetMaxCostGroup(optobjCostTypeEnum.optobjCostTypeMaintenance), -1)
 
                 End If
 
@@ -218,21 +218,21 @@ Partial Module JUNCTION
 
             If ShowFullCostInfo Then
 
-                LocalList.RENVEVIAListAdd("", -1)
-                LocalList.RENVEVIAListAdd("=== SERVICE DURATION ===", -1)
+                LocalList.AFTListAdd("", -1)
+                LocalList.AFTListAdd("=== SERVICE DURATION ===", -1)
 
                 ' ValArrowNull marks an unset service time. Units are appended only when a value
                 ' is set.
                 If .ServiceStart <> ValArrowNull Then
-                    LocalList.RENVEVIAListAdd("Start" & Chr(9) & ToSTR(.ServiceStart) & Chr(32) & .ServiceUnits, -1)
+                    LocalList.AFTListAdd("Start" & Chr(9) & ToSTR(.ServiceStart) & Chr(32) & .ServiceUnits, -1)
                 Else
-                    LocalList.RENVEVIAListAdd("Start" & Chr(9) & "None", -1)
+                    LocalList.AFTListAdd("Start" & Chr(9) & "None", -1)
                 End If
 
                 If .ServiceEnd <> ValArrowNull Then
-                    LocalList.RENVEVIAListAdd("End" & Chr(9) & ToSTR(.ServiceEnd) & Chr(32) & .ServiceUnits, -1)
+                    LocalList.AFTListAdd("End" & Chr(9) & ToSTR(.ServiceEnd) & Chr(32) & .ServiceUnits, -1)
                 Else
-                    LocalList.RENVEVIAListAdd("End" & Chr(9) & "None", -1)
+                    LocalList.AFTListAdd("End" & Chr(9) & "None", -1)
                 End If
 
             End If
@@ -529,7 +529,7 @@ Partial Module JUNCTION
 
     End Function
 
-    Sub LoadEventsinCombo(ByRef LocalCombo As RENVEVIAComboBox)
+    Sub LoadEventsinCombo(ByRef LocalCombo As AFTComboBox)
 
         '**********************************************************************
         '   Purpose: Fill LocalCombo (Event Combo) with events
@@ -555,7 +555,7 @@ Partial Module JUNCTION
 
                     ' The item data is the event code, so callers read the code rather than parse
                     ' the text.
-                    .RENVEVIAListAdd(GetEventText(i), i)
+                    .AFTListAdd(GetEventText(i), i)
 
                 End If
 
@@ -564,7 +564,7 @@ Partial Module JUNCTION
             .BindEnd()
 
             ' Selection is made by text, after BindEnd, using the qualified text of event code 1.
-            .RENVEVIAListSetSelectedItem(GetEventText(1, True), True)
+            .AFTListSetSelectedItem(GetEventText(1, True), True)
 
 
         End With

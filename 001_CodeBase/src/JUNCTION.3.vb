@@ -335,7 +335,7 @@ Partial Module JUNCTION
                             Call LoadJctsIntoCombo(.cCMB_EventFirstObject_FirstEvent, enumJunctionTypes.Pump, False, 0, True, False, True, False)
 
                             'Select current first item
-                            If (.cCMB_EventFirstObject_FirstEvent.RENVEVIAList.Count > 0) Then
+                            If (.cCMB_EventFirstObject_FirstEvent.AFTList.Count > 0) Then
                                 .cCMB_EventFirstObject_FirstEvent.SelectedIndex = 0
                             End If
                         Case 1
@@ -358,7 +358,7 @@ Partial Module JUNCTION
                             Call LoadJctsIntoCombo(.cCMB_EventFirstObject_SecondEvent, enumJunctionTypes.Pump, False, 0, True, False, True, False)
 
                             'Select current first item
-                            If (.cCMB_EventFirstObject_SecondEvent.RENVEVIAList.Count > 0) Then
+                            If (.cCMB_EventFirstObject_SecondEvent.AFTList.Count > 0) Then
                                 .cCMB_EventFirstObject_SecondEvent.SelectedIndex = 0
                             End If
                     End Select
@@ -372,7 +372,7 @@ Partial Module JUNCTION
                             ' Valve state triggers reuse the operator combo to hold valve states,
                             ' not comparison operators. The open state is looked up by name. A
                             ' negative result means it was not found in the list.
-                            .cCMB_EventOperator_FirstEvent.SelectedIndex = .cCMB_EventOperator_FirstEvent.RENVEVIAListGetIndex(PipeConst.cValveOpen)
+                            .cCMB_EventOperator_FirstEvent.SelectedIndex = .cCMB_EventOperator_FirstEvent.AFTListGetIndex(PipeConst.cValveOpen)
                             ' Falling back to the first entry keeps some state selected when the
                             ' open state is missing from the list.
                             If .cCMB_EventOperator_FirstEvent.SelectedIndex < 0 Then
@@ -387,7 +387,7 @@ Partial Module JUNCTION
                             Call LoadJctsIntoCombo(.cCMB_EventFirstObject_FirstEvent, enumJunctionTypes.CheckValve, False, 0, True, False, True, False)
 
                             'Select current first item
-                            If (.cCMB_EventFirstObject_FirstEvent.RENVEVIAList.Count > 0) Then
+                            If (.cCMB_EventFirstObject_FirstEvent.AFTList.Count > 0) Then
                                 .cCMB_EventFirstObject_FirstEvent.SelectedIndex = 0
                             End If
 
@@ -398,7 +398,7 @@ Partial Module JUNCTION
                             Call LoadValveStatesinCombo(.cCMB_EventOperator_SecondEvent, False)
                             ' The second event follows the same rule: prefer the open state, else
                             ' the first entry.
-                            .cCMB_EventOperator_SecondEvent.SelectedIndex = .cCMB_EventOperator_SecondEvent.RENVEVIAListGetIndex(PipeConst.cValveOpen)
+                            .cCMB_EventOperator_SecondEvent.SelectedIndex = .cCMB_EventOperator_SecondEvent.AFTListGetIndex(PipeConst.cValveOpen)
                             If .cCMB_EventOperator_SecondEvent.SelectedIndex < 0 Then
                                 .cCMB_EventOperator_SecondEvent.SelectedIndex = 0
                             End If
@@ -410,7 +410,7 @@ Partial Module JUNCTION
                             Call LoadJctsIntoCombo(.cCMB_EventFirstObject_SecondEvent, enumJunctionTypes.CheckValve, False, 0, True, False, True, False)
 
                             'Select current first item
-                            If (.cCMB_EventFirstObject_SecondEvent.RENVEVIAList.Count > 0) Then
+                            If (.cCMB_EventFirstObject_SecondEvent.AFTList.Count > 0) Then
                                 .cCMB_EventFirstObject_SecondEvent.SelectedIndex = 0
                             End If
                     End Select
@@ -423,7 +423,7 @@ Partial Module JUNCTION
                             Call LoadValveStatesinCombo(.cCMB_EventOperator_FirstEvent, False)
                             ' Relief valve triggers default to the closed state, while check and
                             ' control valve triggers default to open.
-                            .cCMB_EventOperator_FirstEvent.SelectedIndex = .cCMB_EventOperator_FirstEvent.RENVEVIAListGetIndex(PipeConst.cValveClosed)
+                            .cCMB_EventOperator_FirstEvent.SelectedIndex = .cCMB_EventOperator_FirstEvent.AFTListGetIndex(PipeConst.cValveClosed)
                             If .cCMB_EventOperator_FirstEvent.SelectedIndex < 0 Then
                                 .cCMB_EventOperator_FirstEvent.SelectedIndex = 0
                             End If
@@ -435,7 +435,7 @@ Partial Module JUNCTION
                             ' Relief valve triggers list only relief valve junctions.
                             Call LoadJctsIntoCombo(.cCMB_EventFirstObject_FirstEvent, enumJunctionTypes.ReliefValve, False, 0, True, False, True, False)
                             'Select current first item
-                            If (.cCMB_EventFirstObject_FirstEvent.RENVEVIAList.Count > 0) Then
+                            If (.cCMB_EventFirstObject_FirstEvent.AFTList.Count > 0) Then
                                 .cCMB_EventFirstObject_FirstEvent.SelectedIndex = 0
                             End If
                         Case 1
@@ -445,7 +445,7 @@ Partial Module JUNCTION
                             Call LoadValveStatesinCombo(.cCMB_EventOperator_SecondEvent, False)
                             ' The second event uses the same closed-state default for relief
                             ' valves, with the first entry as the fallback.
-                            .cCMB_EventOperator_SecondEvent.SelectedIndex = .cCMB_EventOperator_SecondEvent.RENVEVIAListGetIndex(PipeConst.cValveClosed)
+                            .cCMB_EventOperator_SecondEvent.SelectedIndex = .cCMB_EventOperator_SecondEvent.AFTListGetIndex(PipeConst.cValveClosed)
                             If .cCMB_EventOperator_SecondEvent.SelectedIndex < 0 Then
                                 .cCMB_EventOperator_SecondEvent.SelectedIndex = 0
                             End If
@@ -456,7 +456,7 @@ Partial Module JUNCTION
                             .cCMB_EventFirstObject_SecondEvent.Visible = True
                             Call LoadJctsIntoCombo(.cCMB_EventFirstObject_SecondEvent, enumJunctionTypes.ReliefValve, False, 0, True, False, True, False)
                             'Select current first item
-                            If (.cCMB_EventFirstObject_SecondEvent.RENVEVIAList.Count > 0) Then
+                            If (.cCMB_EventFirstObject_SecondEvent.AFTList.Count > 0) Then
                                 .cCMB_EventFirstObject_SecondEvent.SelectedIndex = 0
                             End If
                     End Select
@@ -470,7 +470,7 @@ Partial Module JUNCTION
                             ' relief valves pass False. That argument is the only difference in
                             ' how the state list is loaded.
                             Call LoadValveStatesinCombo(.cCMB_EventOperator_FirstEvent, True)
-                            .cCMB_EventOperator_FirstEvent.SelectedIndex = .cCMB_EventOperator_FirstEvent.RENVEVIAListGetIndex(PipeConst.cValveOpen)
+                            .cCMB_EventOperator_FirstEvent.SelectedIndex = .cCMB_EventOperator_FirstEvent.AFTListGetIndex(PipeConst.cValveOpen)
                             If .cCMB_EventOperator_FirstEvent.SelectedIndex < 0 Then
                                 .cCMB_EventOperator_FirstEvent.SelectedIndex = 0
                             End If
@@ -482,7 +482,7 @@ Partial Module JUNCTION
                             ' Control valve triggers list only control valve junctions.
                             Call LoadJctsIntoCombo(.cCMB_EventFirstObject_FirstEvent, enumJunctionTypes.ControlValve, False, 0, True, False, True, False)
                             'Select current first item
-                            If (.cCMB_EventFirstObject_FirstEvent.RENVEVIAList.Count > 0) Then
+                            If (.cCMB_EventFirstObject_FirstEvent.AFTList.Count > 0) Then
                                 .cCMB_EventFirstObject_FirstEvent.SelectedIndex = 0
                             End If
                         Case 1
@@ -490,7 +490,7 @@ Partial Module JUNCTION
                             .cLBL_Operator_SecondEvent.Visible = True
                             .cCMB_EventOperator_SecondEvent.Visible = True
                             Call LoadValveStatesinCombo(.cCMB_EventOperator_SecondEvent, True)
-                            .cCMB_EventOperator_SecondEvent.SelectedIndex = .cCMB_EventOperator_SecondEvent.RENVEVIAListGetIndex(PipeConst.cValveOpen)
+                            .cCMB_EventOperator_SecondEvent.SelectedIndex = .cCMB_EventOperator_SecondEvent.AFTListGetIndex(PipeConst.cValveOpen)
                             If .cCMB_EventOperator_SecondEvent.SelectedIndex < 0 Then
                                 .cCMB_EventOperator_SecondEvent.SelectedIndex = 0
                             End If
@@ -501,7 +501,7 @@ Partial Module JUNCTION
                             .cCMB_EventFirstObject_SecondEvent.Visible = True
                             Call LoadJctsIntoCombo(.cCMB_EventFirstObject_SecondEvent, enumJunctionTypes.ControlValve, False, 0, True, False, True, False)
                             'Select current first item
-                            If (.cCMB_EventFirstObject_SecondEvent.RENVEVIAList.Count > 0) Then
+                            If (.cCMB_EventFirstObject_SecondEvent.AFTList.Count > 0) Then
                                 .cCMB_EventFirstObject_SecondEvent.SelectedIndex = 0
                             End If
                     End Select
@@ -530,7 +530,7 @@ Partial Module JUNCTION
                             Call LoadJctsIntoCombo(.cCMB_EventFirstObject_FirstEvent, 0, False, 0, True, True, True, True)
 
                             'Select current first item
-                            If (.cCMB_EventFirstObject_FirstEvent.RENVEVIAList.Count > 0) Then
+                            If (.cCMB_EventFirstObject_FirstEvent.AFTList.Count > 0) Then
                                 .cCMB_EventFirstObject_FirstEvent.SelectedIndex = 0
                             End If
                         Case 1
@@ -552,7 +552,7 @@ Partial Module JUNCTION
                             Call LoadJctsIntoCombo(.cCMB_EventFirstObject_SecondEvent, 0, False, 0, True, True, True, True)
 
                             'Select current first item
-                            If (.cCMB_EventFirstObject_SecondEvent.RENVEVIAList.Count > 0) Then
+                            If (.cCMB_EventFirstObject_SecondEvent.AFTList.Count > 0) Then
                                 .cCMB_EventFirstObject_SecondEvent.SelectedIndex = 0
                             End If
                     End Select
@@ -579,7 +579,7 @@ Partial Module JUNCTION
                             Call LoadJctsIntoCombo(.cCMB_EventFirstObject_FirstEvent, 0, False, 0, True, True, True, True)
 
                             'Select current first item
-                            If (.cCMB_EventFirstObject_FirstEvent.RENVEVIAList.Count > 0) Then
+                            If (.cCMB_EventFirstObject_FirstEvent.AFTList.Count > 0) Then
                                 .cCMB_EventFirstObject_FirstEvent.SelectedIndex = 0
                             End If
                         Case 1
@@ -601,7 +601,7 @@ Partial Module JUNCTION
                             Call LoadJctsIntoCombo(.cCMB_EventFirstObject_SecondEvent, 0, False, 0, True, True, True, True)
 
                             'Select current first item
-                            If (.cCMB_EventFirstObject_SecondEvent.RENVEVIAList.Count > 0) Then
+                            If (.cCMB_EventFirstObject_SecondEvent.AFTList.Count > 0) Then
                                 .cCMB_EventFirstObject_SecondEvent.SelectedIndex = 0
                             End If
                     End Select
@@ -761,7 +761,7 @@ Partial Module JUNCTION
 
                             ' This uses the same empty-list guard as the other junction triggers,
                             ' so nothing is selected when the model has no spray junctions.
-                            If (.cCMB_EventFirstObject_FirstEvent.RENVEVIAList.Count > 0) Then
+                            If (.cCMB_EventFirstObject_FirstEvent.AFTList.Count > 0) Then
                                 .cCMB_EventFirstObject_FirstEvent.SelectedIndex = 0
                             End If
                         Case 1
@@ -781,7 +781,7 @@ Partial Module JUNCTION
                             .cLBL_EventFirstObject_SecondEvent.Text = "Junction:"
                             .cCMB_EventFirstObject_SecondEvent.Visible = True
                             Call LoadJctsIntoCombo(.cCMB_EventFirstObject_SecondEvent, enumJunctionTypes.NodeSpray, False, 0, True, False, True, False)
-                            If (.cCMB_EventFirstObject_SecondEvent.RENVEVIAList.Count > 0) Then
+                            If (.cCMB_EventFirstObject_SecondEvent.AFTList.Count > 0) Then
                                 .cCMB_EventFirstObject_SecondEvent.SelectedIndex = 0
                             End If
                     End Select
@@ -808,7 +808,7 @@ Partial Module JUNCTION
                             Call LoadJctsIntoCombo(.cCMB_EventFirstObject_FirstEvent, enumJunctionTypes.NodeReservoir, False, 0, True, False, True, False)
 
                             'Select current first item
-                            If (.cCMB_EventFirstObject_FirstEvent.RENVEVIAList.Count > 0) Then
+                            If (.cCMB_EventFirstObject_FirstEvent.AFTList.Count > 0) Then
                                 .cCMB_EventFirstObject_FirstEvent.SelectedIndex = 0
                             End If
                         Case 1
@@ -830,7 +830,7 @@ Partial Module JUNCTION
                             Call LoadJctsIntoCombo(.cCMB_EventFirstObject_SecondEvent, enumJunctionTypes.NodeReservoir, False, 0, True, False, True, False)
 
                             'Select current first item
-                            If (.cCMB_EventFirstObject_SecondEvent.RENVEVIAList.Count > 0) Then
+                            If (.cCMB_EventFirstObject_SecondEvent.AFTList.Count > 0) Then
                                 .cCMB_EventFirstObject_SecondEvent.SelectedIndex = 0
                             End If
                     End Select
@@ -857,7 +857,7 @@ Partial Module JUNCTION
                             Call LoadJctsIntoCombo(.cCMB_EventFirstObject_FirstEvent, enumJunctionTypes.NodeReservoir, False, 0, True, False, True, False)
 
                             'Select current first item
-                            If (.cCMB_EventFirstObject_FirstEvent.RENVEVIAList.Count > 0) Then
+                            If (.cCMB_EventFirstObject_FirstEvent.AFTList.Count > 0) Then
                                 .cCMB_EventFirstObject_FirstEvent.SelectedIndex = 0
                             End If
                         Case 1
@@ -879,7 +879,7 @@ Partial Module JUNCTION
                             Call LoadJctsIntoCombo(.cCMB_EventFirstObject_SecondEvent, enumJunctionTypes.NodeReservoir, False, 0, True, False, True, False)
 
                             'Select current first item
-                            If (.cCMB_EventFirstObject_SecondEvent.RENVEVIAList.Count > 0) Then
+                            If (.cCMB_EventFirstObject_SecondEvent.AFTList.Count > 0) Then
                                 .cCMB_EventFirstObject_SecondEvent.SelectedIndex = 0
                             End If
                     End Select
@@ -906,7 +906,7 @@ Partial Module JUNCTION
                             Call LoadJctsIntoCombo(.cCMB_EventFirstObject_FirstEvent, enumJunctionTypes.NodeReservoir, False, 0, True, False, True, False)
 
                             'Select current first item
-                            If (.cCMB_EventFirstObject_FirstEvent.RENVEVIAList.Count > 0) Then
+                            If (.cCMB_EventFirstObject_FirstEvent.AFTList.Count > 0) Then
                                 .cCMB_EventFirstObject_FirstEvent.SelectedIndex = 0
                             End If
                         Case 1
@@ -928,7 +928,7 @@ Partial Module JUNCTION
                             Call LoadJctsIntoCombo(.cCMB_EventFirstObject_SecondEvent, enumJunctionTypes.NodeReservoir, False, 0, True, False, True, False)
 
                             'Select current first item
-                            If (.cCMB_EventFirstObject_SecondEvent.RENVEVIAList.Count > 0) Then
+                            If (.cCMB_EventFirstObject_SecondEvent.AFTList.Count > 0) Then
                                 .cCMB_EventFirstObject_SecondEvent.SelectedIndex = 0
                             End If
                     End Select
@@ -962,7 +962,7 @@ Partial Module JUNCTION
                             Call LoadJctsIntoCombo(.cCMB_EventFirstObject_FirstEvent, 27, False, 0, True, False, False, False)
 
                             'Select current first item
-                            If (.cCMB_EventFirstObject_FirstEvent.RENVEVIAList.Count > 0) Then
+                            If (.cCMB_EventFirstObject_FirstEvent.AFTList.Count > 0) Then
                                 .cCMB_EventFirstObject_FirstEvent.SelectedIndex = 0
                             End If
                         Case 1
@@ -986,7 +986,7 @@ Partial Module JUNCTION
                             Call LoadJctsIntoCombo(.cCMB_EventFirstObject_SecondEvent, 27, False, 0, True, False, False, False)
 
                             'Select current first item
-                            If (.cCMB_EventFirstObject_SecondEvent.RENVEVIAList.Count > 0) Then
+                            If (.cCMB_EventFirstObject_SecondEvent.AFTList.Count > 0) Then
                                 .cCMB_EventFirstObject_SecondEvent.SelectedIndex = 0
                             End If
                     End Select
@@ -1020,7 +1020,7 @@ Partial Module JUNCTION
                             Call LoadJctsIntoCombo(.cCMB_EventFirstObject_FirstEvent, enumJunctionTypes.ReliefValve, False, 0, True, False, False, False)
 
                             'Select current first item
-                            If (.cCMB_EventFirstObject_FirstEvent.RENVEVIAList.Count > 0) Then
+                            If (.cCMB_EventFirstObject_FirstEvent.AFTList.Count > 0) Then
                                 .cCMB_EventFirstObject_FirstEvent.SelectedIndex = 0
                             End If
                         Case 1
@@ -1046,7 +1046,7 @@ Partial Module JUNCTION
                             Call LoadJctsIntoCombo(.cCMB_EventFirstObject_SecondEvent, enumJunctionTypes.ReliefValve, False, 0, True, False, False, False)
 
                             'Select current first item
-                            If (.cCMB_EventFirstObject_SecondEvent.RENVEVIAList.Count > 0) Then
+                            If (.cCMB_EventFirstObject_SecondEvent.AFTList.Count > 0) Then
                                 .cCMB_EventFirstObject_SecondEvent.SelectedIndex = 0
                             End If
                     End Select

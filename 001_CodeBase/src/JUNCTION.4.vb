@@ -4,7 +4,7 @@ Option Explicit On
 Imports System.Math
 Partial Module JUNCTION
 
-    Public Sub CheckSpecWinPressure(ByRef TXT_Pressure As TextBox, ByRef CMB_PressureUnits As RENVEVIAComboBox, ByRef Description As String, ByRef ErrorsExist As Boolean, ByRef ValueIsPressure As Boolean)
+    Public Sub CheckSpecWinPressure(ByRef TXT_Pressure As TextBox, ByRef CMB_PressureUnits As AFTComboBox, ByRef Description As String, ByRef ErrorsExist As Boolean, ByRef ValueIsPressure As Boolean)
         Dim PressureAbs As Single
         Dim Message As String
         Dim PressureValue As Single
@@ -38,7 +38,7 @@ Partial Module JUNCTION
         Exit Sub
 
 ShowMessage:
-        MsgBox(Message, MsgBoxStyle.Exclamation, GlobalMod.RENVEVIAAppName)
+        MsgBox(Message, MsgBoxStyle.Exclamation, GlobalMod.AFTAppName)
         With TXT_Pressure
             ' Text is cleared only for a negative absolute value. PressureAbs stays 0 after a
             ' format error, so the bad entry remains, selected for editing.
@@ -58,7 +58,7 @@ ShowMessage:
         ErrorsExist = True
     End Sub
 
-    Public Sub CheckSpecWinTemperature(ByRef TXT_Temperature As TextBox, ByRef CMB_TemperatureUnits As RENVEVIAComboBox, ByRef ErrorsExist As Boolean)
+    Public Sub CheckSpecWinTemperature(ByRef TXT_Temperature As TextBox, ByRef CMB_TemperatureUnits As AFTComboBox, ByRef ErrorsExist As Boolean)
         Dim TemperatureAbs As Single
         Dim Message As String
         Dim TemperatureValue As Single
@@ -83,7 +83,7 @@ ShowMessage:
         Exit Sub
 
 ShowMessage:
-        MsgBox(Message, MsgBoxStyle.Exclamation, GlobalMod.RENVEVIAAppName)
+        MsgBox(Message, MsgBoxStyle.Exclamation, GlobalMod.AFTAppName)
         With TXT_Temperature
             If TemperatureAbs < 0 Then
                 .Text = ""

@@ -53,14 +53,14 @@ Partial Module JUNCTION
 
                 With CurrentForm.cCMB_IconSize
                     .BindStart()
-                    .RENVEVIAListAdd("200%", 200)
-                    .RENVEVIAListAdd("150%", 150)
-                    .RENVEVIAListAdd("100%", 100)
-                    .RENVEVIAListAdd("75%", 75)
-                    .RENVEVIAListAdd("50%", 50)
-                    .RENVEVIAListAdd("25%", 25)
+                    .AFTListAdd("200%", 200)
+                    .AFTListAdd("150%", 150)
+                    .AFTListAdd("100%", 100)
+                    .AFTListAdd("75%", 75)
+                    .AFTListAdd("50%", 50)
+                    .AFTListAdd("25%", 25)
                     .BindEnd()
-                    .RENVEVIAListSetSelectedItem("100%", True)
+                    .AFTListSetSelectedItem("100%", True)
                 End With
 
                 'Note: Specific components may enable/disable this combobox so the combo box is not required to be enabled for this special operation with multiple element types.
@@ -186,7 +186,7 @@ Partial Module JUNCTION
                     ' A non-negative ImageSize is a percentage that must match one of the values
                     ' added to the size list (200, 150, 100, 75, 50 or 25) for an item to be
                     ' selected.
-                    CurrentForm.cCMB_IconSize.SelectedIndex = CurrentForm.cCMB_IconSize.RENVEVIAListGetIndex(CInt(.ImageSize))
+                    CurrentForm.cCMB_IconSize.SelectedIndex = CurrentForm.cCMB_IconSize.AFTListGetIndex(CInt(.ImageSize))
                 End If
 
                 'design factor
@@ -217,7 +217,7 @@ Partial Module JUNCTION
     End Sub
 
 
-    Public Sub LoadCustomData(ByRef Combo As RENVEVIAComboBox, ByVal JctType As Integer)
+    Public Sub LoadCustomData(ByRef Combo As AFTComboBox, ByVal JctType As Integer)
 
         Dim NumructItems As Integer
 
@@ -227,18 +227,18 @@ Partial Module JUNCTION
         With Combo
             .BindStart()
             ' "(None)" is always the first item, with value -1.
-            .RENVEVIAListAdd("(None)", -1)
+            .AFTListAdd("(None)", -1)
 
             For NumructItems = 1 To NumCustomJcts
                 If CustomJctObj(NumructItems).JctType = JctType Then
                     ' For types other than 8 every custom item has value -1, so only its text
                     ' identifies it. For type 8 the value is the CustomJctObj index.
                     If JctType <> 8 Then
-                        .RENVEVIAListAdd(CustomJctObj(NumructItems).CustomName, -1)
+                        .AFTListAdd(CustomJctObj(NumructItems).CustomName, -1)
                     Else
                         'Can get card definitions from this info when dealing with user defined jcts
                         'Tag stores the number directly, there is only one type of user defined jct
-                        .RENVEVIAListAdd(CustomJctObj(NumructItems).CustomName, NumructItems)
+                        .AFTListAdd(CustomJctObj(NumructItems).CustomName, NumructItems)
                     End If
                 End If
             Next NumructItems
@@ -250,7 +250,7 @@ Partial Module JUNCTION
 
     End Sub
 
-    Public Sub LoadElevationData(ByRef Elev_Text As TextBox, ByRef Elev_Units As RENVEVIAComboBox, _
+    Public Sub LoadElevationData(ByRef Elev_Text As TextBox, ByRef Elev_Units As AFTComboBox, _
                 ByRef JctElv As Single, ByRef JctElvUnits As String)
 
         If EXE_Mode Then On Error Resume Next
@@ -258,15 +258,15 @@ Partial Module JUNCTION
         Load_Length_Units(Elev_Units)
         Elev_Text.Text = ""
         'Need to fake it for ElevationOut no way to tie into length units.  Code from change_combobox_listindex to be used to find the index though
-        Dim ElevOutIndex As Integer = Elev_Units.RENVEVIAListGetIndex(JctElvUnits)
+        Dim ElevOutIndex As Integer = Elev_Units.AFTListGetIndex(JctElvUnits)
         ' When the saved units are not in the length list, the elevation text stays empty.
         If ElevOutIndex >= 0 Then
-            Elev_Units.RENVEVIAListSetSelectedItem(JctElvUnits, True)
+            Elev_Units.AFTListSetSelectedItem(JctElvUnits, True)
             Elev_Text.Text = ToSTR(JctElv)
         End If
     End Sub
 
-    Public Sub LoadFlowRateUnits(ByVal Index As Integer, ByRef CMB_FlowUnits As RENVEVIAComboBox)
+    Public Sub LoadFlowRateUnits(ByVal Index As Integer, ByRef CMB_FlowUnits As AFTComboBox)
 
         Dim FlowRateUnitsIndex As Integer
         Dim FlowRatePreferred As String
@@ -284,7 +284,7 @@ Partial Module JUNCTION
             FlowRatePreferred = COMPDATA.ParameterData.PreferredUnits(5)
         End If
 
-        FlowRateUnitsIndex = CMB_FlowUnits.RENVEVIAListGetIndex(FlowRatePreferred)
+        FlowRateUnitsIndex = CMB_FlowUnits.AFTListGetIndex(FlowRatePreferred)
         ' The preferred unit is selected only when it appears in the loaded list.
         If FlowRateUnitsIndex >= 0 Then
             CMB_FlowUnits.SelectedIndex = FlowRateUnitsIndex
@@ -316,7 +316,7 @@ Partial Module JUNCTION
 
     End Sub
 
-    Public Sub LoadJctsIntoCombo(ByRef CMB_Junctions As RENVEVIAComboBox, ByVal JType As Integer, ByRef PreSelect As Boolean, Optional ByRef DontShowTag As Integer = 0, Optional ByRef ItemDataTag As Boolean = False, Optional ByRef DirectionalTypeJctsOnly As Boolean = False, Optional ByRef ClearList As Boolean = True, Optional ByRef ShowJctType As Boolean = False)
+    Public Sub LoadJctsIntoCombo(ByRef CMB_Junctions As AFTComboBox, ByVal JType As Integer, ByRef PreSelect As Boolean, Optional ByRef DontShowTag As Integer = 0, Optional ByRef ItemDataTag As Boolean = False, Optional ByRef DirectionalTypeJctsOnly As Boolean = False, Optional ByRef ClearList As Boolean = True, Optional ByRef ShowJctType As Boolean = False)
 
         Dim ct As Integer
         Dim JctTag As Integer
@@ -395,9 +395,9 @@ Partial Module JUNCTION
                         End If
                         If ItemDataTag Then
                             'choose to store tag instead of the number
-                            .RENVEVIAListAdd(Name, SaveJctNums(ct))
+                            .AFTListAdd(Name, SaveJctNums(ct))
                         Else
-                            .RENVEVIAListAdd(Name, JctTag)
+                            .AFTListAdd(Name, JctTag)
                         End If
                     End If
                 End If
@@ -409,8 +409,8 @@ Partial Module JUNCTION
             ' With PreSelect set, the first item is selected when any exist. Otherwise nothing is
             ' selected.
             If PreSelect Then
-                If .RENVEVIAList.Count > 0 Then
-                    .SelectedItem = .RENVEVIAList(0)
+                If .AFTList.Count > 0 Then
+                    .SelectedItem = .AFTList(0)
                 Else
                     .SelectedIndex = -1
                 End If
@@ -425,7 +425,7 @@ Partial Module JUNCTION
 
     End Sub
 
-    Public Sub LoadJctsIntoList(ByRef LST_Junctions As RENVEVIAListBox, ByVal JType As Integer, ByRef PreSelect As Boolean, Optional ByRef DontShowTag As Integer = 0, Optional ByRef ItemDataTag As Boolean = False, Optional ByRef DirectionalTypeJctsOnly As Boolean = False, Optional ByRef ClearList As Boolean = True, Optional ByRef ShowJctType As Boolean = False)
+    Public Sub LoadJctsIntoList(ByRef LST_Junctions As AFTListBox, ByVal JType As Integer, ByRef PreSelect As Boolean, Optional ByRef DontShowTag As Integer = 0, Optional ByRef ItemDataTag As Boolean = False, Optional ByRef DirectionalTypeJctsOnly As Boolean = False, Optional ByRef ClearList As Boolean = True, Optional ByRef ShowJctType As Boolean = False)
 
         Dim ct As Integer
         Dim JctTag As Integer
@@ -490,9 +490,9 @@ Partial Module JUNCTION
 
                         If ItemDataTag Then
                             'choose to store tag instead of the number
-                            .RENVEVIAListAdd(TextString, SaveJctNums(ct))
+                            .AFTListAdd(TextString, SaveJctNums(ct))
                         Else
-                            .RENVEVIAListAdd(TextString, JctTag)
+                            .AFTListAdd(TextString, JctTag)
                         End If
 
                         'select the first one that is not used
@@ -500,7 +500,7 @@ Partial Module JUNCTION
                             .BindEnd()
                             If JctSelected(JctTag) = -1 Then
                                 ' Found not selected element, select it and change the temp variable so it is only selected once
-                                .SelectedItem = .RENVEVIAList.Item(.RENVEVIAList.Count - 1)
+                                .SelectedItem = .AFTList.Item(.AFTList.Count - 1)
                                 temp -= 1
                             End If
                         End If
@@ -515,8 +515,8 @@ Partial Module JUNCTION
 
         With LST_Junctions
             If PreSelect Then
-                If .RENVEVIAList.Count > 0 Then
-                    .SelectedItem = .RENVEVIAList(0)
+                If .AFTList.Count > 0 Then
+                    .SelectedItem = .AFTList(0)
                 Else
                     .SelectedIndex = -1
                 End If
@@ -527,7 +527,7 @@ Partial Module JUNCTION
 
     End Sub
 
-    Public Sub LoadJctsIntoList(ByRef LST_Junctions As RENVEVIACheckedListBox, ByVal JType As Integer, ByRef PreSelect As Boolean, Optional ByRef DontShowTag As Integer = 0, Optional ByRef ItemDataTag As Boolean = False, Optional ByRef DirectionalTypeJctsOnly As Boolean = False, Optional ByRef ClearList As Boolean = True, Optional ByRef ShowJctType As Boolean = False)
+    Public Sub LoadJctsIntoList(ByRef LST_Junctions As AFTCheckedListBox, ByVal JType As Integer, ByRef PreSelect As Boolean, Optional ByRef DontShowTag As Integer = 0, Optional ByRef ItemDataTag As Boolean = False, Optional ByRef DirectionalTypeJctsOnly As Boolean = False, Optional ByRef ClearList As Boolean = True, Optional ByRef ShowJctType As Boolean = False)
         Dim ct As Integer
         Dim JctTag As Integer
         Dim X As Integer
@@ -592,9 +592,9 @@ Partial Module JUNCTION
 
                         If ItemDataTag Then
                             'choose to store tag instead of the number
-                            .RENVEVIAListAdd(TextString, SaveJctNums(ct))
+                            .AFTListAdd(TextString, SaveJctNums(ct))
                         Else
-                            .RENVEVIAListAdd(TextString, JctTag)
+                            .AFTListAdd(TextString, JctTag)
                         End If
 
                     End If
@@ -609,10 +609,10 @@ Partial Module JUNCTION
                     If temp > 0 Then
                         ' Item ct - 1 holds either the index or the number, depending on
                         ' ItemDataTag, and that value is what JctSelected is looked up with.
-                        Dim NumIndex As Integer = .RENVEVIAList(ct - 1).Value
+                        Dim NumIndex As Integer = .AFTList(ct - 1).Value
                         'select the ones that are not used
                         If JctSelected(NumIndex) = -1 Then
-                            .SetItemChecked(.RENVEVIAListGetIndex(NumIndex), True)
+                            .SetItemChecked(.AFTListGetIndex(NumIndex), True)
                             temp -= 1
                         End If
                     End If
@@ -627,7 +627,7 @@ Partial Module JUNCTION
     End Sub
 
 
-    Public Sub LoadJctTypes(ByRef Combo As RENVEVIAComboBox, Optional ByRef AddAll As Boolean = True)
+    Public Sub LoadJctTypes(ByRef Combo As AFTComboBox, Optional ByRef AddAll As Boolean = True)
 
         Dim ctr As Integer
 
@@ -635,13 +635,13 @@ Partial Module JUNCTION
 
             .BindStart()
 
-            If AddAll Then .RENVEVIAListAdd("All Junctions", 0)
+            If AddAll Then .AFTListAdd("All Junctions", 0)
 
             ' Type numbers run from 1 to 29. Only types valid for this application that have at
             ' least one component are listed.
             For ctr = 1 To 29
                 If IsJctTypeValidForApp(ctr) Then
-                    If NumberOfComponentTypes(ctr) > 0 Then .RENVEVIAListAdd(COMPDATA.JunctionTypeText(ctr), ctr)
+                    If NumberOfComponentTypes(ctr) > 0 Then .AFTListAdd(COMPDATA.JunctionTypeText(ctr), ctr)
                 End If
             Next ctr
 

@@ -101,14 +101,14 @@ Partial Module JUNCTION
     Public Interface iCommonJunctionForm
 
         ReadOnly Property cTXT_Elevation() As TextBox
-        ReadOnly Property cCMB_ElevationUnits() As RENVEVIAComboBox
+        ReadOnly Property cCMB_ElevationUnits() As AFTComboBox
         ReadOnly Property cCHK_ElevationSame() As CheckBox
         ReadOnly Property cTXT_InitialPressure() As TextBox
-        ReadOnly Property cCMB_InitialPressureUnits() As RENVEVIAComboBox
+        ReadOnly Property cCMB_InitialPressureUnits() As AFTComboBox
         ReadOnly Property cTXT_InitialTemperature() As TextBox
-        ReadOnly Property cCMB_InitialTemperatureUnits() As RENVEVIAComboBox
+        ReadOnly Property cCMB_InitialTemperatureUnits() As AFTComboBox
         ReadOnly Property cTXT_ElevationOut() As TextBox
-        ReadOnly Property cCMB_IconSize() As RENVEVIAComboBox
+        ReadOnly Property cCMB_IconSize() As AFTComboBox
         ReadOnly Property cTXT_Notes() As TextBox
         ReadOnly Property cTab_Specs() As C1.Win.C1Command.C1DockingTabPage
         ReadOnly Property cLBL_InitialTemperature() As Label
@@ -136,14 +136,14 @@ Partial Module JUNCTION
         ''' the window is working on.
         ''' </summary>
         Property cCurrentJctIndex() As Integer
-        ReadOnly Property cCMB_Name() As RENVEVIAComboBox
+        ReadOnly Property cCMB_Name() As AFTComboBox
         Property cFormUsage() As specwinUsageEnum
         Property cRawDataFileName() As String
-        ReadOnly Property cCMB_CustomList() As RENVEVIAComboBox
+        ReadOnly Property cCMB_CustomList() As AFTComboBox
 
-        ReadOnly Property cCMB_BaseAreaType() As RENVEVIAComboBox
+        ReadOnly Property cCMB_BaseAreaType() As AFTComboBox
         ReadOnly Property cTXT_UserBaseArea() As TextBox
-        ReadOnly Property cCMB_UserBaseAreaUnits() As RENVEVIAComboBox
+        ReadOnly Property cCMB_UserBaseAreaUnits() As AFTComboBox
         ReadOnly Property cTXT_BaseArea() As TextBox
         ReadOnly Property cLBL_ConnectedPipe_Downstream() As Label
 
@@ -160,7 +160,7 @@ Partial Module JUNCTION
     ''' </summary>
     Public Interface iCommonJunctionTransientform
 
-        ReadOnly Property cCMB_TransientModel() As RENVEVIAComboBox
+        ReadOnly Property cCMB_TransientModel() As AFTComboBox
 
         ReadOnly Property cOPT_ApplyTransient_None() As RadioButton
         ReadOnly Property cOPT_ApplyTransient_Ignore() As RadioButton
@@ -178,14 +178,14 @@ Partial Module JUNCTION
         ReadOnly Property cLBL_EventValue_FirstEvent() As Label
         ReadOnly Property cLBL_EventFirstObject_FirstEvent() As Label
         ReadOnly Property cLBL_EventSecondObject_FirstEvent() As Label
-        ReadOnly Property cCMB_EventParameter_FirstEvent() As RENVEVIAComboBox
-        ReadOnly Property cCMB_EventOperator_FirstEvent() As RENVEVIAComboBox
+        ReadOnly Property cCMB_EventParameter_FirstEvent() As AFTComboBox
+        ReadOnly Property cCMB_EventOperator_FirstEvent() As AFTComboBox
         ReadOnly Property cTXT_EventValue_FirstEvent() As TextBox
-        ReadOnly Property cCMB_EventValueUnits_FirstEvent() As RENVEVIAComboBox
-        ReadOnly Property cCMB_EventFirstObject_FirstEvent() As RENVEVIAComboBox
-        ReadOnly Property cCMB_EventFirstLocation_FirstEvent() As RENVEVIAComboBox
-        ReadOnly Property cCMB_EventSecondObject_FirstEvent() As RENVEVIAComboBox
-        ReadOnly Property cCMB_EventSecondLocation_FirstEvent() As RENVEVIAComboBox
+        ReadOnly Property cCMB_EventValueUnits_FirstEvent() As AFTComboBox
+        ReadOnly Property cCMB_EventFirstObject_FirstEvent() As AFTComboBox
+        ReadOnly Property cCMB_EventFirstLocation_FirstEvent() As AFTComboBox
+        ReadOnly Property cCMB_EventSecondObject_FirstEvent() As AFTComboBox
+        ReadOnly Property cCMB_EventSecondLocation_FirstEvent() As AFTComboBox
 
         ReadOnly Property cTAB_Event_SecondEvent() As C1.Win.C1Command.C1DockingTabPage
         ReadOnly Property cFRM_EventTab_Second() As Panel
@@ -194,14 +194,14 @@ Partial Module JUNCTION
         ReadOnly Property cLBL_EventValue_SecondEvent() As Label
         ReadOnly Property cLBL_EventFirstObject_SecondEvent() As Label
         ReadOnly Property cLBL_EventSecondObject_SecondEvent() As Label
-        ReadOnly Property cCMB_EventParameter_SecondEvent() As RENVEVIAComboBox
-        ReadOnly Property cCMB_EventOperator_SecondEvent() As RENVEVIAComboBox
+        ReadOnly Property cCMB_EventParameter_SecondEvent() As AFTComboBox
+        ReadOnly Property cCMB_EventOperator_SecondEvent() As AFTComboBox
         ReadOnly Property cTXT_EventValue_SecondEvent() As TextBox
-        ReadOnly Property cCMB_EventValueUnits_SecondEvent() As RENVEVIAComboBox
-        ReadOnly Property cCMB_EventFirstObject_SecondEvent() As RENVEVIAComboBox
-        ReadOnly Property cCMB_EventFirstLocation_SecondEvent() As RENVEVIAComboBox
-        ReadOnly Property cCMB_EventSecondObject_SecondEvent() As RENVEVIAComboBox
-        ReadOnly Property cCMB_EventSecondLocation_SecondEvent() As RENVEVIAComboBox
+        ReadOnly Property cCMB_EventValueUnits_SecondEvent() As AFTComboBox
+        ReadOnly Property cCMB_EventFirstObject_SecondEvent() As AFTComboBox
+        ReadOnly Property cCMB_EventFirstLocation_SecondEvent() As AFTComboBox
+        ReadOnly Property cCMB_EventSecondObject_SecondEvent() As AFTComboBox
+        ReadOnly Property cCMB_EventSecondLocation_SecondEvent() As AFTComboBox
 
         ReadOnly Property cOPT_AbsoluteTransient_Absolute() As RadioButton
         ReadOnly Property cOPT_AbsoluteTransient_Relative() As RadioButton
@@ -267,7 +267,7 @@ Partial Module JUNCTION
 
         ReadOnly Property cGRD_LossMultiplier() As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
         Property cLBL_OptionalColor() As Label
-        Property cCMB_MultiplierDiameterUnits() As RENVEVIAComboBox
+        Property cCMB_MultiplierDiameterUnits() As AFTComboBox
         Property cLBL_ConnectedPipe_Upstream() As Label
 
     End Interface

@@ -114,13 +114,13 @@ Partial Module JUNCTION
     ''' only lines up if the enum runs without gaps from 0 and userDefined is last; a gap would add
     ''' an empty label. Items go in between BindStart and BindEnd.
     ''' </summary>
-    Public Function LoadDarby3KLossTypeText_Elbows(ByRef Darby3KCombo As RENVEVIAComboBox) As Boolean
+    Public Function LoadDarby3KLossTypeText_Elbows(ByRef Darby3KCombo As AFTComboBox) As Boolean
 
         With Darby3KCombo
             .BindStart()
             Dim i As Integer
             For i = 0 To GlobalMod.darby3KresistanceLossTypeElbowEnum.userDefined
-                .RENVEVIAListAdd(Darby3KLossTypeText_Elbows(i), i)
+                .AFTListAdd(Darby3KLossTypeText_Elbows(i), i)
             Next i
             .BindEnd()
         End With
@@ -251,13 +251,13 @@ Partial Module JUNCTION
     ''' Same rule as for elbows: the valve enum must run without gaps from 0 to userDefined, or
     ''' empty labels appear.
     ''' </summary>
-    Public Function LoadDarby3KLossTypeText_Valves(ByRef Darby3KCombo As RENVEVIAComboBox) As Boolean
+    Public Function LoadDarby3KLossTypeText_Valves(ByRef Darby3KCombo As AFTComboBox) As Boolean
 
         With Darby3KCombo
             .BindStart()
             Dim i As Integer
             For i = 0 To GlobalMod.darby3KresistanceLossTypeValveEnum.userDefined
-                .RENVEVIAListAdd(Darby3KLossTypeText_Valves(i), i)
+                .AFTListAdd(Darby3KLossTypeText_Valves(i), i)
             Next
             .BindEnd()
         End With
@@ -466,7 +466,7 @@ Partial Module JUNCTION
 
     End Function
 
-    Public Function LoadEquivLengthLossTypeText_Valves(ByRef EquivLengthCombo As RENVEVIAComboBox) As Boolean
+    Public Function LoadEquivLengthLossTypeText_Valves(ByRef EquivLengthCombo As AFTComboBox) As Boolean
 
         With EquivLengthCombo
             .BindStart()
@@ -474,7 +474,7 @@ Partial Module JUNCTION
             ' Every value from valve_butterfly to userDefined gets an item. A value in that range
             ' with no label shows as an empty entry.
             For i = GlobalMod.equivLengthLossTypeValveEnum.valve_butterfly To GlobalMod.equivLengthLossTypeValveEnum.userDefined
-                .RENVEVIAListAdd(EquivLengthLossTypeText_Valves(i), i)
+                .AFTListAdd(EquivLengthLossTypeText_Valves(i), i)
             Next
             .BindEnd()
         End With
@@ -706,7 +706,7 @@ Partial Module JUNCTION
 
     End Sub
 
-    Public Function LoadEquivLengthLossTypeText_Elbows(ByRef EquivLengthCombo As RENVEVIAComboBox) As Boolean
+    Public Function LoadEquivLengthLossTypeText_Elbows(ByRef EquivLengthCombo As AFTComboBox) As Boolean
 
         With EquivLengthCombo
             .BindStart()
@@ -714,7 +714,7 @@ Partial Module JUNCTION
             ' Every value from elbow_45 to userDefined gets an item, so a gap in the enum would
             ' give an empty entry.
             For i = GlobalMod.equivLengthLossTypeElbowEnum.elbow_45 To GlobalMod.equivLengthLossTypeElbowEnum.userDefined
-                .RENVEVIAListAdd(EquivLengthLossTypeText_Elbows(i), i)
+                .AFTListAdd(EquivLengthLossTypeText_Elbows(i), i)
             Next
             .BindEnd()
         End With

@@ -3,7 +3,7 @@ Option Compare Text
 Partial Module JUNCTION
 
 
- Public Sub LoadValveStatesinCombo(ByRef LocalCombo As RENVEVIAComboBox, Optional ByRef ControlValveFlag As Boolean = False)
+ Public Sub LoadValveStatesinCombo(ByRef LocalCombo As AFTComboBox, Optional ByRef ControlValveFlag As Boolean = False)
 	  Dim VS As Integer, VSText As String
 
 	  With LocalCombo
@@ -14,12 +14,12 @@ Partial Module JUNCTION
 		  If ControlValveFlag Then
 			  For VS = 0 To 9
 				  VSText = GetValveStateText(VS, False)
-				  If Len(VSText) > 0 Then LocalCombo.RENVEVIAListAdd(VSText, VS)
+				  If Len(VSText) > 0 Then LocalCombo.AFTListAdd(VSText, VS)
 			  Next VS
 		  Else
 			  For VS = 0 To 1
 				  VSText = GetValveStateText(VS, False)
-				  If Len(VSText) > 0 Then LocalCombo.RENVEVIAListAdd(VSText, VS)
+				  If Len(VSText) > 0 Then LocalCombo.AFTListAdd(VSText, VS)
 			  Next VS
 		  End If
 
@@ -27,20 +27,20 @@ Partial Module JUNCTION
 	  End With
   End Sub
 
-  Sub LoadLocationsinCombo(ByRef LocalCombo As RENVEVIAComboBox)
+  Sub LoadLocationsinCombo(ByRef LocalCombo As AFTComboBox)
 	  With LocalCombo
 		  .Visible = True
 		  .BindStart()
 
-		  .RENVEVIAListAdd("Inlet", Location.Inlet)
-		  .RENVEVIAListAdd("Outlet", Location.Outlet)
+		  .AFTListAdd("Inlet", Location.Inlet)
+		  .AFTListAdd("Outlet", Location.Outlet)
 
 		  .BindEnd()
 		  ' Inlet is always selected after loading.
-		  .SelectedItem = .RENVEVIAList.Item(0)
+		  .SelectedItem = .AFTList.Item(0)
 	  End With
   End Sub
-  Sub LoadOperatorsinCombo(ByRef LocalCombo As RENVEVIAComboBox)
+  Sub LoadOperatorsinCombo(ByRef LocalCombo As AFTComboBox)
 	  Dim I As Integer
 	  Dim PrevVal As Integer
 
@@ -48,21 +48,21 @@ Partial Module JUNCTION
 		  ' The selection is remembered by value and restored by value after the list is
 		  ' rebuilt. With no prior selection, the first operator is chosen.
 		  If .SelectedIndex >= 0 Then
-			  PrevVal = .RENVEVIAListGetValue((.SelectedIndex))
+			  PrevVal = .AFTListGetValue((.SelectedIndex))
 		  Else
 			  PrevVal = -1
 		  End If
 		  .BindStart()
 
 		  For I = 0 To 4
-			  LocalCombo.RENVEVIAListAdd(GetOperatorText(I), I)
+			  LocalCombo.AFTListAdd(GetOperatorText(I), I)
 		  Next I
 
 		  .BindEnd()
 		  If PrevVal >= 0 Then
-			  .SelectedItem = .RENVEVIAList(.RENVEVIAListGetIndex(PrevVal))
+			  .SelectedItem = .AFTList(.AFTListGetIndex(PrevVal))
 		  Else
-			  .SelectedItem = .RENVEVIAList(0)
+			  .SelectedItem = .AFTList(0)
 		  End If
 	  End With
 
@@ -176,14 +176,14 @@ End Function
 	  GetVacValveTypeText = S
 
   End Function
-  Sub SetLastElevationData(ByRef ElevCombo As RENVEVIAComboBox, ByRef ElevText As System.Windows.Forms.TextBox)
+  Sub SetLastElevationData(ByRef ElevCombo As AFTComboBox, ByRef ElevText As System.Windows.Forms.TextBox)
 
 	  ' Acts only when ElevationSpecified is 2 and the last units are present in the combo.
 	  ' Only the text box is filled; the combo's selection is not changed.
 	  If ParameterData.ElevationSpecified = 2 Then
 
 		  If UnitsExist(ParameterData.LastElevationUnits) Then
-			  Dim Index As Integer = ElevCombo.RENVEVIAListGetIndex(ParameterData.LastElevationUnits)
+			  Dim Index As Integer = ElevCombo.AFTListGetIndex(ParameterData.LastElevationUnits)
 			  If Index >= 0 Then ElevText.Text = ToSTR(ParameterData.LastElevation)
 		  End If
 	  End If
@@ -387,14 +387,14 @@ End Function
 	  If SourceForm.cGRD_LossMultiplier.Col <> 1 Then
 		  Dim Msg As String
 		  Msg = "The cursor must be in the diameter column in order to insert a diameter."
-		  MsgBox(Msg, MsgBoxStyle.OkOnly Or MsgBoxStyle.Information, RENVEVIAAppName)
+		  MsgBox(Msg, MsgBoxStyle.OkOnly Or MsgBoxStyle.Information, AFTAppName)
 		  Exit Sub
 	  End If
 
 	  If NumberOfPipeMaterials = 0 Then
 		  Dim Msg As String
 		  Msg = "There are no materials in the pipe material database from which to choose. Cannot select a nominal diameter."
-		  MsgBox(Msg, MsgBoxStyle.OkOnly Or MsgBoxStyle.Information, RENVEVIAAppName)
+		  MsgBox(Msg, MsgBoxStyle.OkOnly Or MsgBoxStyle.Information, AFTAppName)
 		  Exit Sub
 	  End If
 
@@ -618,7 +618,7 @@ End Function
 
   End Function
 
-  Public Sub ChkCustomVal(ByRef Combo1 As RENVEVIAComboBox)
+  Public Sub ChkCustomVal(ByRef Combo1 As AFTComboBox)
 	  If EXE_Mode Then On Error Resume Next
 
 	  Dim S As String
@@ -627,7 +627,7 @@ End Function
 
 	  ' Any text other than "(None)" or empty switches the combo to the "(None)" entry.
 	  If Combo1.Text = S Or Len(Combo1.Text) = 0 Then Exit Sub
-	  Combo1.SelectedIndex = Combo1.RENVEVIAListGetIndex(S)
+	  Combo1.SelectedIndex = Combo1.AFTListGetIndex(S)
   End Sub
   Function CheckHighlight() As Integer
 	  ' Maps -1 to 0 and every other value to -1.
@@ -678,7 +678,7 @@ End Function
 			  ElseIf JctTagRegister.IsTagUsedInAParentScenario(JctObj(SourceForm.cCurrentJctIndex).Number) Then
 				  MsgFlag = "This junction exists in one or more parent scenarios." & " If you change the junction number all junction data will become permanently disconnected from the parent scenario."
 				  MsgFlag = MsgFlag & vbNewLine & vbNewLine & "Do you want to change the junction number here?"
-				  Match = MsgBox(MsgFlag, MsgBoxStyle.OkCancel Or MsgBoxStyle.Question Or MsgBoxStyle.DefaultButton2, RENVEVIAAppName)
+				  Match = MsgBox(MsgFlag, MsgBoxStyle.OkCancel Or MsgBoxStyle.Question Or MsgBoxStyle.DefaultButton2, AFTAppName)
 				  ' Cancel restores the old number without an error message, but still sets
 				  ' ErrorsExist.
 				  If Match = MsgBoxResult.Cancel Then GoTo ChkJctNumReset
@@ -690,7 +690,7 @@ End Function
 
 
 ChkJctNumError:
-	  MsgBox(MsgFlag, MsgBoxStyle.OkOnly Or MsgBoxStyle.Exclamation, RENVEVIAAppName)
+	  MsgBox(MsgFlag, MsgBoxStyle.OkOnly Or MsgBoxStyle.Exclamation, AFTAppName)
 
 ChkJctNumReset:
 	  With SourceForm.cTXT_JctNumber

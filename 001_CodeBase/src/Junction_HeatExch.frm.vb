@@ -156,7 +156,7 @@ Partial Friend Class HexForm
                 End If
 
                 'If Variable Area
-                Select Case CMB_BaseAreaType.RENVEVIAListSelectedValue()
+                Select Case CMB_BaseAreaType.AFTListSelectedValue()
                     Case 2, 3
                         TXT_UserBaseArea.BackColor = color_obj
                 End Select
@@ -381,7 +381,7 @@ Partial Friend Class HexForm
                         ' A False result from the first selection means the stored units are not
                         ' in the list. They are appended and then selected again.
                         If Not error_found Then
-                            CMB_InnerDiameterUnits.RENVEVIAListAdd(.TubeIDUnits, -1)
+                            CMB_InnerDiameterUnits.AFTListAdd(.TubeIDUnits, -1)
                             error_found = Change_ComboBox_ListIndex(CMB_InnerDiameterUnits, .TubeIDUnits, False, False, False)
                         End If
                         TXT_InnerDiameter.Text = ToSTR(.TubeID)
@@ -395,17 +395,17 @@ Partial Friend Class HexForm
                 End If
             End If
 
-            material_index = CMB_Material.RENVEVIAListSelectedValue()
+            material_index = CMB_Material.AFTListSelectedValue()
             ' Size and type indexes are -1 when nothing is selected.
             If CMB_Size.SelectedItem Is Nothing Then
                 size_index = -1
             Else
-                size_index = CMB_Size.RENVEVIAListSelectedValue()
+                size_index = CMB_Size.AFTListSelectedValue()
             End If
             If CMB_Type.SelectedItem Is Nothing Then
                 type_index = -1
             Else
-                type_index = CMB_Type.RENVEVIAListSelectedValue()
+                type_index = CMB_Type.AFTListSelectedValue()
             End If
 
             Call ClearOptions(FRM_FrictionDatabase)
@@ -451,7 +451,7 @@ Partial Friend Class HexForm
             End If
 
             If no_friction = False Then
-                CMB_FrictionType.SelectedIndex = CMB_FrictionType.RENVEVIAListGetIndex(.RoughnessType)
+                CMB_FrictionType.SelectedIndex = CMB_FrictionType.AFTListGetIndex(.RoughnessType)
 
                 TXT_Friction.Text = ""
                 ' Types 0 and 10 carry units: diameter units for 0, resistance units for 10. Type

@@ -18,18 +18,18 @@ Partial Class MatNameForm
 	'Required by the Windows Form Designer
 	Private components As System.ComponentModel.IContainer
 	Public ToolTip1 As System.Windows.Forms.ToolTip
-	Public WithEvents CMB_WallThicknessUnits As CodeBase.RENVEVIAComboBox
+	Public WithEvents CMB_WallThicknessUnits As CodeBase.AFTComboBox
 	Public WithEvents TXT_WallThickness As System.Windows.Forms.TextBox
 	Public WithEvents TXT_NonCylinder2 As System.Windows.Forms.TextBox
-	Public WithEvents CMB_NonCylinder2Units As CodeBase.RENVEVIAComboBox
+	Public WithEvents CMB_NonCylinder2Units As CodeBase.AFTComboBox
 	Public WithEvents TXT_NonCylinder1 As System.Windows.Forms.TextBox
-	Public WithEvents CMB_NonCylinder1Units As CodeBase.RENVEVIAComboBox
-	Public WithEvents CMB_Geometry As CodeBase.RENVEVIAComboBox
+	Public WithEvents CMB_NonCylinder1Units As CodeBase.AFTComboBox
+	Public WithEvents CMB_Geometry As CodeBase.AFTComboBox
 	Public WithEvents TXT_FrictionDescription As System.Windows.Forms.TextBox
-	Public WithEvents CMB_RoughnessType As CodeBase.RENVEVIAComboBox
+	Public WithEvents CMB_RoughnessType As CodeBase.AFTComboBox
 	Public WithEvents TXT_Roughness As System.Windows.Forms.TextBox
-	Public WithEvents CMB_RoughnessUnits As CodeBase.RENVEVIAComboBox
-	Public WithEvents CMB_InnerDiameterUnits As CodeBase.RENVEVIAComboBox
+	Public WithEvents CMB_RoughnessUnits As CodeBase.AFTComboBox
+	Public WithEvents CMB_InnerDiameterUnits As CodeBase.AFTComboBox
 	Public WithEvents TXT_InnerDiameter As System.Windows.Forms.TextBox
 	Public WithEvents BTN_Cancel As System.Windows.Forms.Button
 	Public WithEvents BTN_OK As System.Windows.Forms.Button
@@ -37,9 +37,9 @@ Partial Class MatNameForm
 	Public WithEvents TXT_Size As System.Windows.Forms.TextBox
 	Public WithEvents TXT_Material As System.Windows.Forms.TextBox
 	Public WithEvents TXT_InsulationDescription As System.Windows.Forms.TextBox
-	Public WithEvents CMB_InsulationDatabase As CodeBase.RENVEVIAComboBox
+	Public WithEvents CMB_InsulationDatabase As CodeBase.AFTComboBox
 	Public WithEvents TXT_InsulationThickness As System.Windows.Forms.TextBox
-	Public WithEvents CMB_InsulationThicknessUnits As CodeBase.RENVEVIAComboBox
+	Public WithEvents CMB_InsulationThicknessUnits As CodeBase.AFTComboBox
 	Public WithEvents LBL_WallThickness As System.Windows.Forms.Label
 	Public WithEvents LBL_NonCylinder2 As System.Windows.Forms.Label
 	Public WithEvents LBL_NonCylinder1 As System.Windows.Forms.Label
@@ -60,18 +60,18 @@ Partial Class MatNameForm
     <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container
         Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
-        Me.CMB_WallThicknessUnits = New CodeBase.RENVEVIAComboBox
+        Me.CMB_WallThicknessUnits = New CodeBase.AFTComboBox
         Me.TXT_WallThickness = New System.Windows.Forms.TextBox
         Me.TXT_NonCylinder2 = New System.Windows.Forms.TextBox
-        Me.CMB_NonCylinder2Units = New CodeBase.RENVEVIAComboBox
+        Me.CMB_NonCylinder2Units = New CodeBase.AFTComboBox
         Me.TXT_NonCylinder1 = New System.Windows.Forms.TextBox
-        Me.CMB_NonCylinder1Units = New CodeBase.RENVEVIAComboBox
-        Me.CMB_Geometry = New CodeBase.RENVEVIAComboBox
+        Me.CMB_NonCylinder1Units = New CodeBase.AFTComboBox
+        Me.CMB_Geometry = New CodeBase.AFTComboBox
         Me.TXT_FrictionDescription = New System.Windows.Forms.TextBox
-        Me.CMB_RoughnessType = New CodeBase.RENVEVIAComboBox
+        Me.CMB_RoughnessType = New CodeBase.AFTComboBox
         Me.TXT_Roughness = New System.Windows.Forms.TextBox
-        Me.CMB_RoughnessUnits = New CodeBase.RENVEVIAComboBox
-        Me.CMB_InnerDiameterUnits = New CodeBase.RENVEVIAComboBox
+        Me.CMB_RoughnessUnits = New CodeBase.AFTComboBox
+        Me.CMB_InnerDiameterUnits = New CodeBase.AFTComboBox
         Me.TXT_InnerDiameter = New System.Windows.Forms.TextBox
         Me.BTN_Cancel = New System.Windows.Forms.Button
         Me.BTN_OK = New System.Windows.Forms.Button
@@ -79,9 +79,9 @@ Partial Class MatNameForm
         Me.TXT_Size = New System.Windows.Forms.TextBox
         Me.TXT_Material = New System.Windows.Forms.TextBox
         Me.TXT_InsulationDescription = New System.Windows.Forms.TextBox
-        Me.CMB_InsulationDatabase = New CodeBase.RENVEVIAComboBox
+        Me.CMB_InsulationDatabase = New CodeBase.AFTComboBox
         Me.TXT_InsulationThickness = New System.Windows.Forms.TextBox
-        Me.CMB_InsulationThicknessUnits = New CodeBase.RENVEVIAComboBox
+        Me.CMB_InsulationThicknessUnits = New CodeBase.AFTComboBox
         Me.LBL_WallThickness = New System.Windows.Forms.Label
         Me.LBL_NonCylinder2 = New System.Windows.Forms.Label
         Me.LBL_NonCylinder1 = New System.Windows.Forms.Label

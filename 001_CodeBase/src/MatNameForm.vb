@@ -108,7 +108,7 @@ Partial Friend Class MatNameForm
                 TempStr = TempStr & SepType
                 TempStr = TempStr & SepType & "1"
                 TempStr = TempStr & SepType & Clean_String(TXT_FrictionDescription.Text) 'Description for new friction data set
-                TempStr = TempStr & SepType & ToSTR(CMB_RoughnessType.RENVEVIAListSelectedValue)
+                TempStr = TempStr & SepType & ToSTR(CMB_RoughnessType.AFTListSelectedValue)
                 TempStr = TempStr & SepType & Clean_String(CDecimalWrite(TXT_Roughness.Text))  'Type and value of friction
                 TempStr = TempStr & SepType & CMB_RoughnessUnits.Text
         End Select
@@ -127,7 +127,7 @@ Partial Friend Class MatNameForm
                 ' The selected value is the 1-based CustomInsulationObj index stored by
                 ' LoadInsulationData.
                 If CMB_InsulationDatabase.Items.Count > 0 Then
-                    With COMPDATA.CustomInsulationObj(CMB_InsulationDatabase.RENVEVIAListSelectedValue)
+                    With COMPDATA.CustomInsulationObj(CMB_InsulationDatabase.AFTListSelectedValue)
                         version = .Version
                     End With
                 Else
@@ -171,7 +171,7 @@ Partial Friend Class MatNameForm
         If VB.Len(TXT_Material.Text) = 0 And LBL_Material.Enabled Then
             PassCheck = False
             MsgString = "No Material name was entered."
-            MsgBox(MsgString, MsgBoxStyle.Information, RENVEVIAAppName)
+            MsgBox(MsgString, MsgBoxStyle.Information, AFTAppName)
             With TXT_Material
                 If .Enabled And .Visible Then .Focus()
             End With
@@ -181,7 +181,7 @@ Partial Friend Class MatNameForm
         If VB.Len(TXT_Size.Text) = 0 And LBL_Size.Enabled Then
             PassCheck = False
             MsgString = "No Size name was entered."
-            MsgBox(MsgString, MsgBoxStyle.Information, RENVEVIAAppName)
+            MsgBox(MsgString, MsgBoxStyle.Information, AFTAppName)
             With TXT_Size
                 If .Enabled And .Visible Then .Focus()
             End With
@@ -191,7 +191,7 @@ Partial Friend Class MatNameForm
         If VB.Len(TXT_Type.Text) = 0 And LBL_Type.Enabled Then
             PassCheck = False
             MsgString = "No Type name was entered."
-            MsgBox(MsgString, MsgBoxStyle.Information, RENVEVIAAppName)
+            MsgBox(MsgString, MsgBoxStyle.Information, AFTAppName)
             With TXT_Type
                 If .Enabled And .Visible Then .Focus()
             End With
@@ -202,7 +202,7 @@ Partial Friend Class MatNameForm
         If CSingle(TXT_InnerDiameter.Text, False, False) <= 0 And LBL_InnerDiameter.Enabled Then
             PassCheck = False
             MsgString = "Valid Diameter was not entered."
-            MsgBox(MsgString, MsgBoxStyle.Information, RENVEVIAAppName)
+            MsgBox(MsgString, MsgBoxStyle.Information, AFTAppName)
             If VB.Len(TXT_InnerDiameter.Text) > 0 Then TXT_InnerDiameter.Text = ""
             With TXT_InnerDiameter
                 If .Enabled And .Visible Then .Focus()
@@ -215,7 +215,7 @@ Partial Friend Class MatNameForm
         If CSingle(TXT_WallThickness.Text, False, False) <= 0 And Len(TXT_WallThickness.Text) > 0 And LBL_WallThickness.Enabled Then
             PassCheck = False
             MsgString = "Valid Wall Thickness was not entered."
-            MsgBox(MsgString, MsgBoxStyle.Information, RENVEVIAAppName)
+            MsgBox(MsgString, MsgBoxStyle.Information, AFTAppName)
             If VB.Len(TXT_WallThickness.Text) > 0 Then TXT_WallThickness.Text = ""
             With TXT_WallThickness
                 If .Enabled And .Visible Then .Focus()
@@ -228,7 +228,7 @@ Partial Friend Class MatNameForm
         If CSingle(TXT_Roughness.Text, False, False) < 0 And LBL_Roughness.Enabled Then
             PassCheck = False
             MsgString = "Valid Roughness was not entered."
-            MsgBox(MsgString, MsgBoxStyle.Information, RENVEVIAAppName)
+            MsgBox(MsgString, MsgBoxStyle.Information, AFTAppName)
             If VB.Len(TXT_Roughness.Text) > 0 Then TXT_Roughness.Text = ""
             With TXT_Roughness
                 If .Enabled And .Visible Then .Focus()
@@ -239,7 +239,7 @@ Partial Friend Class MatNameForm
         If VB.Len(TXT_FrictionDescription.Text) = 0 And LBL_FrictionDescription.Enabled Then
             PassCheck = False
             MsgString = "No Friction Data Set Description was entered."
-            MsgBox(MsgString, MsgBoxStyle.Information, RENVEVIAAppName)
+            MsgBox(MsgString, MsgBoxStyle.Information, AFTAppName)
             With TXT_FrictionDescription
                 If .Enabled And .Visible Then .Focus()
             End With
@@ -247,11 +247,11 @@ Partial Friend Class MatNameForm
         End If
 
         If Len(TXT_Roughness.Text) = 0 And LBL_Roughness.Enabled Then
-            Select Case CMB_RoughnessType.RENVEVIAListSelectedValue
+            Select Case CMB_RoughnessType.AFTListSelectedValue
                 Case frictionModel.Colebrook, frictionModel.HazenWillams, frictionModel.Hooper, frictionModel.hooperKinematic, frictionModel.SpecificResistance
                     PassCheck = False
                     MsgString = "No Friction Value data was entered."
-                    MsgBox(MsgString, MsgBoxStyle.Information, RENVEVIAAppName)
+                    MsgBox(MsgString, MsgBoxStyle.Information, AFTAppName)
                     With TXT_Roughness
                         If .Enabled And .Visible Then .Focus()
                     End With
@@ -263,7 +263,7 @@ Partial Friend Class MatNameForm
             If GetMatNameIndex(TXT_Material.Text) > 0 Then
                 PassCheck = False
                 MsgString = "'" & TXT_Material.Text & "' is already in use as a Pipe Material Name. Please specify a different Name."
-                MsgBox(MsgString, MsgBoxStyle.Information, RENVEVIAAppName)
+                MsgBox(MsgString, MsgBoxStyle.Information, AFTAppName)
                 With TXT_Material
                     .SelectionStart = 0
                     .SelectionLength = VB.Len(TXT_Material.Text)
@@ -299,7 +299,7 @@ Partial Friend Class MatNameForm
             If Convert_To_Feet(CMB_InnerDiameterUnits.Text) * CSingle(TXT_InnerDiameter.Text, False, False) >= Convert_To_Feet(CMB_NonCylinder1Units.Text) * CSingle(TXT_NonCylinder1.Text, False, False) Then
                 MsgString = "A tube diameter greater than a coil diameter is not physically meaningful. Please"
                 MsgString = MsgString & " select a tube diameter that is smaller than the coil diameter."
-                MsgBox(MsgString, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+                MsgBox(MsgString, MsgBoxStyle.Exclamation, AFTAppName)
                 With TXT_InnerDiameter
                     .Text = ""
                     If .Visible And .Enabled Then .Focus()
@@ -451,7 +451,7 @@ Partial Friend Class MatNameForm
 
         Dim selected_index As Integer
 
-        selected_index = CMB_RoughnessType.RENVEVIAListSelectedValue
+        selected_index = CMB_RoughnessType.AFTListSelectedValue
 
         ' Re-enabled for every model; the arms below set visibility.
         TXT_Roughness.Enabled = True
@@ -576,7 +576,7 @@ Partial Friend Class MatNameForm
         Load_Roughness_Text(CMB_RoughnessType)
     End Sub
 
-    Private Sub LoadInsulationData(ByRef Combo1 As RENVEVIAComboBox)
+    Private Sub LoadInsulationData(ByRef Combo1 As AFTComboBox)
 
         Dim InsulationNum As Integer
 
@@ -586,7 +586,7 @@ Partial Friend Class MatNameForm
             ' Insulation sets are numbered from 1, and each entry's value is its index in
             ' CustomInsulationObj.
             For InsulationNum = 1 To NumCustomInsulations
-                .RENVEVIAListAdd(CustomInsulationObj(InsulationNum).Name, InsulationNum)
+                .AFTListAdd(CustomInsulationObj(InsulationNum).Name, InsulationNum)
             Next
 
             .BindEnd()
@@ -621,8 +621,8 @@ Partial Friend Class MatNameForm
                     If Geometry < 0 Then Geometry = 0
                     ' Removes every geometry entry except the one whose value is Geometry. Walking
                     ' backwards keeps RemoveAt from skipping the item after each removal.
-                    For Counter = CMB_Geometry.RENVEVIAList.Count - 1 To 0 Step -1
-                        If CMB_Geometry.RENVEVIAList(Counter).Value <> Geometry Then CMB_Geometry.RENVEVIAList.RemoveAt(Counter)
+                    For Counter = CMB_Geometry.AFTList.Count - 1 To 0 Step -1
+                        If CMB_Geometry.AFTList(Counter).Value <> Geometry Then CMB_Geometry.AFTList.RemoveAt(Counter)
                     Next Counter
                 End With
 
@@ -793,7 +793,7 @@ Partial Friend Class MatNameForm
                             ' OD gives no positive gap, so no diameter is written.
                             If WidthIn >= Heightin Then
                                 MsgString = "Outer Pipe inner diameter must be greater than the Inner Pipe outer diameter."
-                                MsgBox(MsgString, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+                                MsgBox(MsgString, MsgBoxStyle.Exclamation, AFTAppName)
                                 Exit Sub
                             End If
 
@@ -844,7 +844,7 @@ Partial Friend Class MatNameForm
     Private Function getGeometryIndex() As Integer
         With CMB_Geometry
             If .SelectedIndex >= 0 Then
-                getGeometryIndex = CMB_Geometry.RENVEVIAListSelectedValue
+                getGeometryIndex = CMB_Geometry.AFTListSelectedValue
             Else
                 getGeometryIndex = 0
             End If

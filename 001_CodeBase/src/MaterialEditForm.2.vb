@@ -36,13 +36,13 @@ Partial Friend Class MaterialEditForm
         If LVW_FrictionDataSets.SelectedItems.Count = 0 Then
             'plse select a data series to edit
             ErrMsg = "First select a friction data set to change."
-            MsgBox(ErrMsg, MsgBoxStyle.Information, RENVEVIAAppName)
+            MsgBox(ErrMsg, MsgBoxStyle.Information, AFTAppName)
             Exit Sub
         End If
 
         If GetFrictionSourceType() <> SourceFileType.AFM Then
             ErrMsg = "This friction data set cannot be changed because it is from a read-only file."
-            MsgBox(ErrMsg, MsgBoxStyle.Information, RENVEVIAAppName)
+            MsgBox(ErrMsg, MsgBoxStyle.Information, AFTAppName)
             Exit Sub
         End If
         ' The deepest selected level owns the data set. A positive type index means a pipe type,
@@ -81,7 +81,7 @@ Partial Friend Class MaterialEditForm
                 ' the existing units are shown rather than replaced.
                 OddValues = Change_ComboBox_ListIndex(.CMB_InnerDiameterUnits, PipeMatSize.IDUnits, False, False, False)
                 If Not OddValues Then
-                    .CMB_InnerDiameterUnits.RENVEVIAListAdd(CStr(PipeMatSize.IDUnits), -1)
+                    .CMB_InnerDiameterUnits.AFTListAdd(CStr(PipeMatSize.IDUnits), -1)
                     OddValues = Change_ComboBox_ListIndex(.CMB_InnerDiameterUnits, PipeMatSize.IDUnits, False, False, False)
                 End If
 
@@ -92,7 +92,7 @@ Partial Friend Class MaterialEditForm
                 .TXT_Material.Text = TVW_Materials.SelectedNode.Text
             End If
 
-            .CMB_RoughnessType.SelectedIndex = .CMB_RoughnessType.RENVEVIAListGetIndex(PipeMatSize.FrictionModel(L_FrictionDataSetIndex))
+            .CMB_RoughnessType.SelectedIndex = .CMB_RoughnessType.AFTListGetIndex(PipeMatSize.FrictionModel(L_FrictionDataSetIndex))
 
             .TXT_Roughness.Text = ToSTR(PipeMatSize.FrictionValue(L_FrictionDataSetIndex))
             ' Selecting the whole roughness text lets the user's typing replace the old value.
@@ -102,7 +102,7 @@ Partial Friend Class MaterialEditForm
 
             OddValues = Change_ComboBox_ListIndex(.CMB_RoughnessUnits, PipeMatSize.FrictionValueUnits(L_FrictionDataSetIndex), False, False, False)
             If Not OddValues Then
-                .CMB_RoughnessUnits.RENVEVIAListAdd(CStr(PipeMatSize.FrictionValueUnits(L_FrictionDataSetIndex)), -1)
+                .CMB_RoughnessUnits.AFTListAdd(CStr(PipeMatSize.FrictionValueUnits(L_FrictionDataSetIndex)), -1)
                 OddValues = Change_ComboBox_ListIndex(.CMB_RoughnessUnits, PipeMatSize.FrictionValueUnits(L_FrictionDataSetIndex), False, False, False)
             End If
         End With
@@ -121,7 +121,7 @@ Partial Friend Class MaterialEditForm
         With Frm
             FormUnitValue = CSingle(.TXT_Roughness.Text, False, False)
             FormUnitString = .CMB_RoughnessUnits.Text
-            NewFSType = .CMB_RoughnessType.RENVEVIAListSelectedValue()
+            NewFSType = .CMB_RoughnessType.AFTListSelectedValue()
             NewFSName = Clean_String(Trim(.TXT_FrictionDescription.Text))
         End With
 
@@ -176,7 +176,7 @@ Skip_Edit:
         ' refused the same way.
         If Len(OldFSName) = 0 Then
             ErrMsg = "No friction data set is selected. Nothing to delete."
-            MsgBox(ErrMsg, MsgBoxStyle.Information, RENVEVIAAppName)
+            MsgBox(ErrMsg, MsgBoxStyle.Information, AFTAppName)
             Exit Sub
         End If
 
@@ -188,7 +188,7 @@ Skip_Edit:
         End With
 
         ' DefaultButton2 makes No the default button, so pressing Enter does not delete.
-        ans = MsgBox(OtherInfo, MsgBoxStyle.YesNo Or MsgBoxStyle.Question Or MsgBoxStyle.DefaultButton2, RENVEVIAAppName)
+        ans = MsgBox(OtherInfo, MsgBoxStyle.YesNo Or MsgBoxStyle.Question Or MsgBoxStyle.DefaultButton2, AFTAppName)
         If ans = MsgBoxResult.No Then
             Exit Sub
         End If
@@ -208,7 +208,7 @@ Skip_Edit:
             TypeFS = Nothing
             If Not success Then
                 OtherInfo = "An unknown error occurred deleting the Friction Data Set: " & OldFSName
-                MsgBox(OtherInfo, MsgBoxStyle.Information, RENVEVIAAppName)
+                MsgBox(OtherInfo, MsgBoxStyle.Information, AFTAppName)
                 Exit Sub
             End If
         ElseIf L_SizeIndex > 0 Then
@@ -217,7 +217,7 @@ Skip_Edit:
             SizeFS = Nothing
             If Not success Then
                 OtherInfo = "An unknown error occurred deleting the Friction Data Set: " & OldFSName
-                MsgBox(OtherInfo, MsgBoxStyle.Information, RENVEVIAAppName)
+                MsgBox(OtherInfo, MsgBoxStyle.Information, AFTAppName)
                 Exit Sub
             End If
         ElseIf L_MatIndex > 0 Then
@@ -226,7 +226,7 @@ Skip_Edit:
             MatFS = Nothing
             If Not success Then
                 OtherInfo = "An unknown error occurred deleting the Friction Data Set: " & OldFSName
-                MsgBox(OtherInfo, MsgBoxStyle.Information, RENVEVIAAppName)
+                MsgBox(OtherInfo, MsgBoxStyle.Information, AFTAppName)
                 Exit Sub
             End If
         End If

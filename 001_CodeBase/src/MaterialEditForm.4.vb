@@ -804,14 +804,14 @@ ErrFrm:
             ' with its index as the item value.
             For PhysicalPropertyIndex = 0 To 4
                 If pmattemp.PhysicalPropertyIsPolynomial(PhysicalPropertyIndex) Then
-                    .RENVEVIAListAdd(PIPEMod.GetPipeMaterialPropertyText(PhysicalPropertyIndex, False), PhysicalPropertyIndex)
+                    .AFTListAdd(PIPEMod.GetPipeMaterialPropertyText(PhysicalPropertyIndex, False), PhysicalPropertyIndex)
                 End If
             Next PhysicalPropertyIndex
 
             .BindEnd()
 
             ' A selection is made only when at least one property qualified.
-            If .RENVEVIAList.Count > 0 Then .RENVEVIAListSetSelectedItem(1, True)
+            If .AFTList.Count > 0 Then .AFTListSetSelectedItem(1, True)
         End With
 
         pmattemp = Nothing

@@ -53,10 +53,10 @@ Partial Friend Class MaterialEditForm
                     ' appended, so the grid has no empty row between entries.
                     If Sep1 = True Then
                         .TextMatrix(0, 0) = "Parameter"
-                        .TextMatrix(0, 1) = ToUpperRENVEVIA(GetPipeMaterialPropertyText(n, True))
+                        .TextMatrix(0, 1) = ToUpperAFT(GetPipeMaterialPropertyText(n, True))
                         Sep1 = False
                     Else
-                        .AddItem(("Parameter" & Chr(9)) + ToUpperRENVEVIA(GetPipeMaterialPropertyText(n, True)))
+                        .AddItem(("Parameter" & Chr(9)) + ToUpperAFT(GetPipeMaterialPropertyText(n, True)))
                     End If
                     ' Rows - 1 is the row just written, so only that header row is shaded.
                     SetGridCellColor(GRD_PhysicalProperties, System.Drawing.SystemColors.ButtonFace, .Rows - 1, .Cols - 1)

@@ -50,7 +50,7 @@ Partial Friend Class MaterialEditForm
 	Public WithEvents LVW_InsulationDataSets As System.Windows.Forms.ListView
 	Public WithEvents _FRM_TabFolder_1 As System.Windows.Forms.Panel
 	Public WithEvents TAB_InsulationDataSets As C1.Win.C1Command.C1DockingTabPage
-	Public WithEvents CMB_GraphPropertyTypes As RENVEVIAComboBox
+	Public WithEvents CMB_GraphPropertyTypes As AFTComboBox
 	Public WithEvents BTN_Graph As System.Windows.Forms.Button
 	Public WithEvents FRM_Graph As System.Windows.Forms.GroupBox
 	Public WithEvents BTN_SpecifyPhysicalProperties As System.Windows.Forms.Button
@@ -58,7 +58,7 @@ Partial Friend Class MaterialEditForm
 	Public WithEvents _FRM_TabFolder_2 As System.Windows.Forms.Panel
 	Public WithEvents TAB_PipeThermophysicalProperties As C1.Win.C1Command.C1DockingTabPage
 	Public WithEvents TAB_Specs As C1.Win.C1Command.C1DockingTab
-	Public WithEvents LST_Summary As RENVEVIAListBox
+	Public WithEvents LST_Summary As AFTListBox
 	Public WithEvents BTN_Cancel As System.Windows.Forms.Button
 	Public WithEvents BTN_Help As System.Windows.Forms.Button
 	Public WithEvents BTN_OK As System.Windows.Forms.Button

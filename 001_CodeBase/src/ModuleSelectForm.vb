@@ -86,7 +86,7 @@ Friend Class ModuleSelectForm
                 ' Otherwise the data-loss warning is shown with Cancel as the default button.
                 If MaxPipeIndex = 0 And MaxJctIndex = 0 Then
                     ErrMess = LanguageObj.GetLangString(LangGroupEnum.langgroupRIGHTS_MANAGEMENT, "The following modules were in use and now are being deactivated:") & vbCrLf & vbCrLf & ErrMess & vbCrLf & vbCrLf & LanguageObj.GetLangString(LangGroupEnum.langgroupRIGHTS_MANAGEMENT, "Are you sure you want to deactivate these modules?")
-                    Ans = MsgBox(ErrMess, MsgBoxStyle.OkCancel Or MsgBoxStyle.Question, RENVEVIAAppName)
+                    Ans = MsgBox(ErrMess, MsgBoxStyle.OkCancel Or MsgBoxStyle.Question, AFTAppName)
                     If Ans = MsgBoxResult.Cancel Then
                         ' Cancel leaves the dialog open with nothing applied. Only enabled boxes
                         ' are put back to their values on entry; disabled boxes keep their current
@@ -101,7 +101,7 @@ Friend Class ModuleSelectForm
                     End If
                 Else
                     ErrMess = LanguageObj.GetLangString(LangGroupEnum.langgroupRIGHTS_MANAGEMENT, "The following modules were in use and now are being deactivated:") & vbCrLf & vbCrLf & ErrMess & vbCrLf & vbCrLf & LanguageObj.GetLangString(LangGroupEnum.langgroupRIGHTS_MANAGEMENT, "Any data in this model (including data in other scenarios) associated with these modules may be lost if you continue.") & " " & LanguageObj.GetLangString(LangGroupEnum.langgroupRIGHTS_MANAGEMENT, "Are you sure you want to deactivate these modules and possibly lose data?") & vbCrLf & vbCrLf & LanguageObj.GetLangString(LangGroupEnum.langgroupRIGHTS_MANAGEMENT, "If you are not sure it is highly recommended you select Cancel.")
-                    Ans = MsgBox(ErrMess, MsgBoxStyle.OkCancel Or MsgBoxStyle.Question Or MsgBoxStyle.DefaultButton2, RENVEVIAAppName)
+                    Ans = MsgBox(ErrMess, MsgBoxStyle.OkCancel Or MsgBoxStyle.Question Or MsgBoxStyle.DefaultButton2, AFTAppName)
                     If Ans = MsgBoxResult.Cancel Then
                         If CHK_GSC.Enabled Then SetCheckBox(CHK_GSC, GSCEnabledOriginal)
                         If CHK_XTS.Enabled Then SetCheckBox(CHK_XTS, XTSEnabledOriginal)
@@ -114,11 +114,11 @@ Friend Class ModuleSelectForm
                         ' Only token and network-key protection get the note that licences stay
                         ' held until exit.
                         If ProtectionMode = protectmodeEnum.protectmodeToken Then
-                            ErrMess = LanguageObj.GetLangString(LangGroupEnum.langgroupRIGHTS_MANAGEMENT, "The selected modules are no longer active. Note that inactive module tokens cannot be released until you exit") & " " & RENVEVIAAppName & "."
-                            Ans = MsgBox(ErrMess, vbInformation, RENVEVIAAppName)
+                            ErrMess = LanguageObj.GetLangString(LangGroupEnum.langgroupRIGHTS_MANAGEMENT, "The selected modules are no longer active. Note that inactive module tokens cannot be released until you exit") & " " & AFTAppName & "."
+                            Ans = MsgBox(ErrMess, vbInformation, AFTAppName)
                         ElseIf ProtectionMode = protectmodeEnum.protectmodeNetworkKey Then
-                            ErrMess = LanguageObj.GetLangString(LangGroupEnum.langgroupRIGHTS_MANAGEMENT, "The selected modules are no longer active. Note that inactive module licenses cannot be released until you exit") & " " & RENVEVIAAppName & "."
-                            Ans = MsgBox(ErrMess, vbInformation, RENVEVIAAppName)
+                            ErrMess = LanguageObj.GetLangString(LangGroupEnum.langgroupRIGHTS_MANAGEMENT, "The selected modules are no longer active. Note that inactive module licenses cannot be released until you exit") & " " & AFTAppName & "."
+                            Ans = MsgBox(ErrMess, vbInformation, AFTAppName)
                         End If
                     End If
                 End If
@@ -134,7 +134,7 @@ Friend Class ModuleSelectForm
             If FormUsageType = formusageEnum.formusageShowFromStart And Not COMPDATA.GeneralPref.ShowActivateModulesStartup Then
                 Me.Close()
                 ErrMess = LanguageObj.GetLangString(LangGroupEnum.langgroupRIGHTS_MANAGEMENT, "This window will no longer display at start up. You can turn this feature back on by choosing 'Activate Modules' on the Tools menu.")
-                Ans = MsgBox(ErrMess, MsgBoxStyle.Information, RENVEVIAAppName)
+                Ans = MsgBox(ErrMess, MsgBoxStyle.Information, AFTAppName)
             End If
         End If
 
@@ -298,7 +298,7 @@ Friend Class ModuleSelectForm
         SetFonts(Me)
         ' LoadFlag stays True until a Show method has filled the controls.
         LoadFlag = True
-        FRM_Modules.Text = RENVEVIAAppName & " Modules"
+        FRM_Modules.Text = AFTAppName & " Modules"
         LBL_GSC.Visible = False
         LBL_XTS.Visible = False
         LBL_SSL.Visible = False
@@ -337,7 +337,7 @@ Friend Class ModuleSelectForm
     ''' </summary>
     Public Sub ShowFromStart()
         FormUsageType = formusageEnum.formusageShowFromStart
-        Me.Text = Me.Text & " - " & RENVEVIAAppName
+        Me.Text = Me.Text & " - " & AFTAppName
 
         Call LoadModuleStartData()
         ' This snapshot lets OK write the general preferences only when the startup choice

@@ -92,16 +92,16 @@ Partial Module OUTPUT
                     .Items.Add(LanguageObj.GetLangString(LangGroupEnum.langgroupSOLUTION_INFO, "Pressure Tolerance") & "= " & ToSTR(COMPDATA.SolutionData.RelPressure) & " " & LanguageObj.GetLangString(LangGroupEnum.langgroupSOLUTION_INFO, "relative change"))
                 Case 2
                     .Items.Add(LanguageObj.GetLangString(LangGroupEnum.langgroupSOLUTION_INFO, "Pressure Tolerance") & "= " & ToSTR(COMPDATA.SolutionData.AbsPressure) & " " & Trim(COMPDATA.SolutionData.PressureUnits))
-                    ' The joining word is translated and then passed through ToUpperRENVEVIA. The
+                    ' The joining word is translated and then passed through ToUpperAFT. The
                     ' relative tolerance carries no unit, only the translated "relative change"
                     ' text.
-                    .Items.Add(ToUpperRENVEVIA(LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Or")) & " = " & ToSTR(COMPDATA.SolutionData.RelPressure) & " " & LanguageObj.GetLangString(LangGroupEnum.langgroupSOLUTION_INFO, "relative change"))
+                    .Items.Add(ToUpperAFT(LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Or")) & " = " & ToSTR(COMPDATA.SolutionData.RelPressure) & " " & LanguageObj.GetLangString(LangGroupEnum.langgroupSOLUTION_INFO, "relative change"))
                 Case 3
                     ' Pressure type 3 also writes the absolute mass flow tolerance ahead of the
                     ' pressure lines, whatever FlowType holds below.
                     .Items.Add(LanguageObj.GetLangString(LangGroupEnum.langgroupSOLUTION_INFO, "Mass Flow Rate Tolerance") & "= " & ToSTR(COMPDATA.SolutionData.AbsFlow) & " " & Trim(COMPDATA.SolutionData.FlowUnits))
                     .Items.Add(LanguageObj.GetLangString(LangGroupEnum.langgroupSOLUTION_INFO, "Pressure Tolerance") & "= " & ToSTR(COMPDATA.SolutionData.AbsPressure) & " " & Trim(COMPDATA.SolutionData.PressureUnits))
-                    .Items.Add(ToUpperRENVEVIA(LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "And")) & " = " & ToSTR(COMPDATA.SolutionData.RelPressure) & " " & LanguageObj.GetLangString(LangGroupEnum.langgroupSOLUTION_INFO, "relative change"))
+                    .Items.Add(ToUpperAFT(LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "And")) & " = " & ToSTR(COMPDATA.SolutionData.RelPressure) & " " & LanguageObj.GetLangString(LangGroupEnum.langgroupSOLUTION_INFO, "relative change"))
             End Select
 
             Select Case COMPDATA.SolutionData.FlowType
@@ -111,10 +111,10 @@ Partial Module OUTPUT
                     .Items.Add(LanguageObj.GetLangString(LangGroupEnum.langgroupSOLUTION_INFO, "Mass Flow Rate Tolerance") & "= " & ToSTR(COMPDATA.SolutionData.RelFlow) & " " & LanguageObj.GetLangString(LangGroupEnum.langgroupSOLUTION_INFO, "relative change"))
                 Case 2
                     .Items.Add(LanguageObj.GetLangString(LangGroupEnum.langgroupSOLUTION_INFO, "Mass Flow Rate Tolerance") & "= " & ToSTR(COMPDATA.SolutionData.AbsFlow) & " " & Trim(COMPDATA.SolutionData.FlowUnits))
-                    .Items.Add(ToUpperRENVEVIA(LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Or")) & " = " & ToSTR(COMPDATA.SolutionData.RelFlow) & " " & LanguageObj.GetLangString(LangGroupEnum.langgroupSOLUTION_INFO, "relative change"))
+                    .Items.Add(ToUpperAFT(LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Or")) & " = " & ToSTR(COMPDATA.SolutionData.RelFlow) & " " & LanguageObj.GetLangString(LangGroupEnum.langgroupSOLUTION_INFO, "relative change"))
                 Case 3
                     .Items.Add(LanguageObj.GetLangString(LangGroupEnum.langgroupSOLUTION_INFO, "Mass Flow Rate Tolerance") & "= " & ToSTR(COMPDATA.SolutionData.AbsFlow) & " " & Trim(COMPDATA.SolutionData.FlowUnits))
-                    .Items.Add(ToUpperRENVEVIA(LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "And")) & " = " & ToSTR(COMPDATA.SolutionData.RelFlow) & " " & LanguageObj.GetLangString(LangGroupEnum.langgroupSOLUTION_INFO, "relative change"))
+                    .Items.Add(ToUpperAFT(LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "And")) & " = " & ToSTR(COMPDATA.SolutionData.RelFlow) & " " & LanguageObj.GetLangString(LangGroupEnum.langgroupSOLUTION_INFO, "relative change"))
             End Select
 
             'write message if relaxation was reduced to lower than the flow change tolerance
@@ -133,10 +133,10 @@ Partial Module OUTPUT
                     .Items.Add(LanguageObj.GetLangString(LangGroupEnum.langgroupSOLUTION_INFO, "Enthalpy Tolerance") & "= " & ToSTR(COMPDATA.SolutionData.RelTemperatureEnthalpy) & " " & LanguageObj.GetLangString(LangGroupEnum.langgroupSOLUTION_INFO, "relative change"))
                 Case 2
                     .Items.Add(LanguageObj.GetLangString(LangGroupEnum.langgroupSOLUTION_INFO, "Enthalpy Tolerance") & "= " & ToSTR(COMPDATA.SolutionData.AbsTemperatureEnthalpy) & " " & Trim(COMPDATA.SolutionData.TemperatureEnthalpyUnits))
-                    .Items.Add(ToUpperRENVEVIA(LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Or")) & " = " & ToSTR(COMPDATA.SolutionData.RelTemperatureEnthalpy) & " " & LanguageObj.GetLangString(LangGroupEnum.langgroupSOLUTION_INFO, "relative change"))
+                    .Items.Add(ToUpperAFT(LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Or")) & " = " & ToSTR(COMPDATA.SolutionData.RelTemperatureEnthalpy) & " " & LanguageObj.GetLangString(LangGroupEnum.langgroupSOLUTION_INFO, "relative change"))
                 Case 3
                     .Items.Add(LanguageObj.GetLangString(LangGroupEnum.langgroupSOLUTION_INFO, "Enthalpy Tolerance") & "= " & ToSTR(COMPDATA.SolutionData.AbsTemperatureEnthalpy) & " " & Trim(COMPDATA.SolutionData.TemperatureEnthalpyUnits))
-                    .Items.Add(ToUpperRENVEVIA(LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "And")) & " = " & ToSTR(COMPDATA.SolutionData.RelTemperatureEnthalpy) & " " & LanguageObj.GetLangString(LangGroupEnum.langgroupSOLUTION_INFO, "relative change"))
+                    .Items.Add(ToUpperAFT(LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "And")) & " = " & ToSTR(COMPDATA.SolutionData.RelTemperatureEnthalpy) & " " & LanguageObj.GetLangString(LangGroupEnum.langgroupSOLUTION_INFO, "relative change"))
             End Select
 
             'concentration calculation option 
@@ -148,10 +148,10 @@ Partial Module OUTPUT
                         .Items.Add(LanguageObj.GetLangString(LangGroupEnum.langgroupSOLUTION_INFO, "Concentration Tolerance") & "= " & ToSTR(COMPDATA.SolutionData.RelConcentration) & " " & LanguageObj.GetLangString(LangGroupEnum.langgroupSOLUTION_INFO, "relative change"))
                     Case 2
                         .Items.Add(LanguageObj.GetLangString(LangGroupEnum.langgroupSOLUTION_INFO, "Concentration Tolerance") & "= " & ToSTR(COMPDATA.SolutionData.AbsConcentration) & " " & Trim(COMPDATA.SolutionData.ConcentrationUnits))
-                        .Items.Add(ToUpperRENVEVIA(LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Or")) & " = " & ToSTR(COMPDATA.SolutionData.RelConcentration) & " " & LanguageObj.GetLangString(LangGroupEnum.langgroupSOLUTION_INFO, "relative change"))
+                        .Items.Add(ToUpperAFT(LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Or")) & " = " & ToSTR(COMPDATA.SolutionData.RelConcentration) & " " & LanguageObj.GetLangString(LangGroupEnum.langgroupSOLUTION_INFO, "relative change"))
                     Case 3
                         .Items.Add(LanguageObj.GetLangString(LangGroupEnum.langgroupSOLUTION_INFO, "Concentration Tolerance") & "= " & ToSTR(COMPDATA.SolutionData.AbsConcentration) & " " & Trim(COMPDATA.SolutionData.ConcentrationUnits))
-                        .Items.Add(ToUpperRENVEVIA(LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "And")) & " = " & ToSTR(COMPDATA.SolutionData.RelConcentration) & " " & LanguageObj.GetLangString(LangGroupEnum.langgroupSOLUTION_INFO, "relative change"))
+                        .Items.Add(ToUpperAFT(LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "And")) & " = " & ToSTR(COMPDATA.SolutionData.RelConcentration) & " " & LanguageObj.GetLangString(LangGroupEnum.langgroupSOLUTION_INFO, "relative change"))
                 End Select
             End If
             'relaxation

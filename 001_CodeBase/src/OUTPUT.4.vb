@@ -6,7 +6,7 @@ Partial Module OUTPUT
     Function GetDefaultTitle() As String
         Dim Suffix As String
 
-        Suffix = RENVEVIAAppName & " Model" 'OK to translate
+        Suffix = AFTAppName & " Model" 'OK to translate
 
         Return Suffix
 
@@ -15,7 +15,7 @@ Partial Module OUTPUT
     ''' Fills the combo with the units for one result parameter and selects Units when that unit is
     ''' known. In EXE_Mode, errors inside are skipped rather than raised.
     ''' </summary>
-    Public Sub LoadOutputUnitsCombo(ByRef Combo As RENVEVIAComboBox, ByRef ObjType As COMPDATA.objtypesEnum, ByVal Index As Integer, ByVal Units As String)
+    Public Sub LoadOutputUnitsCombo(ByRef Combo As AFTComboBox, ByRef ObjType As COMPDATA.objtypesEnum, ByVal Index As Integer, ByVal Units As String)
 
         If EXE_Mode Then
             On Error Resume Next
@@ -393,7 +393,7 @@ Partial Module OUTPUT
                     If ParamID > 0 Then
                         With PipeOutputParams(ParamID)
                             If .UsesUnits Then
-                                If OutputControlForm.LST_Units.RENVEVIAListItemDataIsChecked(.UnitType) Then
+                                If OutputControlForm.LST_Units.AFTListItemDataIsChecked(.UnitType) Then
                                     'dont change to unitless
                                     OutputData.DisplayOrderPipe(i).OutputDisplayUnits = ParameterData.PreferredUnits(.UnitType)
                                 End If
@@ -406,7 +406,7 @@ Partial Module OUTPUT
                     If ParamID > 0 Then
                         With PipeHTOutputParams(ParamID)
                             If .UsesUnits Then
-                                If OutputControlForm.LST_Units.RENVEVIAListItemDataIsChecked(.UnitType) Then
+                                If OutputControlForm.LST_Units.AFTListItemDataIsChecked(.UnitType) Then
                                     'dont change to unitless
                                     OutputData.DisplayOrderPipeHT(i).OutputDisplayUnits = ParameterData.PreferredUnits(.UnitType)
                                 End If
@@ -419,7 +419,7 @@ Partial Module OUTPUT
                     If ParamID > 0 Then
                         With PipeInternalParams(ParamID)
                             If .UsesUnits Then
-                                If OutputControlForm.LST_Units.RENVEVIAListItemDataIsChecked(.UnitType) Then
+                                If OutputControlForm.LST_Units.AFTListItemDataIsChecked(.UnitType) Then
                                     'dont change to unitless
                                     OutputData.DisplayOrderPipeInternal(i).OutputDisplayUnits = ParameterData.PreferredUnits(.UnitType)
                                 End If
@@ -432,7 +432,7 @@ Partial Module OUTPUT
                     If ParamID > 0 Then
                         With JctOutputParams(ParamID)
                             If .UsesUnits Then
-                                If OutputControlForm.LST_Units.RENVEVIAListItemDataIsChecked(.UnitType) Then
+                                If OutputControlForm.LST_Units.AFTListItemDataIsChecked(.UnitType) Then
                                     'dont change to unitless
                                     OutputData.DisplayOrderJct(i).OutputDisplayUnits = ParameterData.PreferredUnits(.UnitType)
                                 End If
@@ -445,7 +445,7 @@ Partial Module OUTPUT
                     If ParamID > 0 Then
                         With PumpSumOutputParams(ParamID)
                             If .UsesUnits Then
-                                If OutputControlForm.LST_Units.RENVEVIAListItemDataIsChecked(.UnitType) Then
+                                If OutputControlForm.LST_Units.AFTListItemDataIsChecked(.UnitType) Then
                                     'dont change to unitless
                                     OutputData.DisplayOrderPumpSum(i).OutputDisplayUnits = ParameterData.PreferredUnits(.UnitType)
                                 End If
@@ -458,7 +458,7 @@ Partial Module OUTPUT
                     If ParamID > 0 Then
                         With ValveSumOutputParams(ParamID)
                             If .UsesUnits Then
-                                If OutputControlForm.LST_Units.RENVEVIAListItemDataIsChecked(.UnitType) Then
+                                If OutputControlForm.LST_Units.AFTListItemDataIsChecked(.UnitType) Then
                                     'dont change to unitless
                                     OutputData.DisplayOrderValveSum(i).OutputDisplayUnits = ParameterData.PreferredUnits(.UnitType)
                                 End If
@@ -471,7 +471,7 @@ Partial Module OUTPUT
                     If ParamID > 0 Then
                         With HexSumOutputParams(ParamID)
                             If .UsesUnits Then
-                                If OutputControlForm.LST_Units.RENVEVIAListItemDataIsChecked(.UnitType) Then
+                                If OutputControlForm.LST_Units.AFTListItemDataIsChecked(.UnitType) Then
                                     'dont change to unitless
                                     OutputData.DisplayOrderHexSum(i).OutputDisplayUnits = ParameterData.PreferredUnits(.UnitType)
                                 End If
@@ -484,7 +484,7 @@ Partial Module OUTPUT
                     If ParamID > 0 Then
                         With TankSumOutputParams(ParamID)
                             If .UsesUnits Then
-                                If OutputControlForm.LST_Units.RENVEVIAListItemDataIsChecked(.UnitType) Then
+                                If OutputControlForm.LST_Units.AFTListItemDataIsChecked(.UnitType) Then
                                     'dont change to unitless
                                     OutputData.DisplayOrderTankSum(i).OutputDisplayUnits = ParameterData.PreferredUnits(.UnitType)
                                 End If
@@ -500,7 +500,7 @@ Partial Module OUTPUT
                         If ParamID > 0 Then
                             With PipeOptOutputParams(ParamID)
                                 If .UsesUnits Then
-                                    If OutputControlForm.LST_Units.RENVEVIAListItemDataIsChecked(.UnitType) Then
+                                    If OutputControlForm.LST_Units.AFTListItemDataIsChecked(.UnitType) Then
                                         'dont change to unitless
                                         OutputData.DisplayOrderPipeOpt(i).OutputDisplayUnits = ParameterData.PreferredUnits(.UnitType)
                                     End If
@@ -515,7 +515,7 @@ Partial Module OUTPUT
                     If ParamID > 0 Then
                         With CostReportOutputParams(ParamID)
                             If .UsesUnits Then
-                                If OutputControlForm.LST_Units.RENVEVIAListItemDataIsChecked(.UnitType) Then
+                                If OutputControlForm.LST_Units.AFTListItemDataIsChecked(.UnitType) Then
                                     'dont change to unitless
                                     OutputData.DisplayOrderCostReport(i).OutputDisplayUnits = ParameterData.PreferredUnits(.UnitType)
                                 End If

@@ -195,7 +195,7 @@ Partial Module Optimization
                 End If
             Next j
             If PumpListExists Then
-                MsgBox("Pump List: " & PumpListName & " already exists.", vbExclamation + vbOKOnly, RENVEVIAAppName)
+                MsgBox("Pump List: " & PumpListName & " already exists.", vbExclamation + vbOKOnly, AFTAppName)
                 ' The pump lines of a duplicate list are still read and discarded so that the next
                 ' header lines up.
                 GetIntegerData(nline, icut, irype, ItemNum, ival)
@@ -322,7 +322,7 @@ Partial Module Optimization
                 End If
             Next j
             If JctListExists Then
-                MsgBox("Junction List: " & JctListName & " already exists.", vbExclamation + vbOKOnly, RENVEVIAAppName)
+                MsgBox("Junction List: " & JctListName & " already exists.", vbExclamation + vbOKOnly, AFTAppName)
                 ' The entries of a duplicate list are consumed so that the following header is
                 ' read at the right place.
                 GetIntegerData(nline, icut, irype, ItemNum, ival)
@@ -377,7 +377,7 @@ Partial Module Optimization
     '   Created: 10/05/00
     '
     ' ******************************************************************
-    Sub LoadPipeOptList(ByRef SourceControl As RENVEVIAComboBox, Optional ByRef SelfPipeNumber As Integer = -1)
+    Sub LoadPipeOptList(ByRef SourceControl As AFTComboBox, Optional ByRef SelfPipeNumber As Integer = -1)
 
         Dim i, ipipenum As Integer, PipesFound As Integer
         Dim isort() As Integer
@@ -412,7 +412,7 @@ Partial Module Optimization
                 If SelfPipeNumber = isort(i) Then
                 Else
                     ipipenum = PipeIndexFromTag(isort(i))
-                    SourceControl.RENVEVIAListAdd(PipeObj(ipipenum).NumberAndName(False, 3, False), isort(i))
+                    SourceControl.AFTListAdd(PipeObj(ipipenum).NumberAndName(False, 3, False), isort(i))
                 End If
             Next
 

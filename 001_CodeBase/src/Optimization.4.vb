@@ -104,23 +104,23 @@ Partial Module Optimization
                         ' added only when the list is not empty.
                         If .LST_Info.Items.Count > 0 Then
                             For Cntr = 1 To 3
-                                .LST_Info.RENVEVIAListAdd("")
+                                .LST_Info.AFTListAdd("")
                             Next Cntr
                         End If
                         ' Set unconditionally, because this is the first section that can be
                         ' added. Later sections set HelpTopic only while it is still 0, so the
                         ' first problem found picks the help topic.
                         .HelpTopic = 2516
-                        .LST_Info.RENVEVIAListAdd("These pipes are not linked to a valid link basis pipe.")
-                        .LST_Info.RENVEVIAListAdd("Either the pipe(s) they are linked to no longer exist,")
-                        .LST_Info.RENVEVIAListAdd("are not set as a Link Basis, or are not currently being")
-                        .LST_Info.RENVEVIAListAdd("sized. Please choose new link basis pipes.")
-                        .LST_Info.RENVEVIAListAdd(" ")
+                        .LST_Info.AFTListAdd("These pipes are not linked to a valid link basis pipe.")
+                        .LST_Info.AFTListAdd("Either the pipe(s) they are linked to no longer exist,")
+                        .LST_Info.AFTListAdd("are not set as a Link Basis, or are not currently being")
+                        .LST_Info.AFTListAdd("sized. Please choose new link basis pipes.")
+                        .LST_Info.AFTListAdd(" ")
                         ' Pipes are listed in display row order. PipeIndexFromRow must map rows 1
                         ' to MaxPipeIndex to valid pipe indexes.
                         For PipeRow = 1 To MaxPipeIndex
                             If PipeRangeFlagBehavior(PipeIndexFromRow(PipeRow)) > 0 Then
-                                .LST_Info.RENVEVIAListAdd(PipeObj(PipeIndexFromRow(PipeRow)).NumberAndName(True, 3, False))
+                                .LST_Info.AFTListAdd(PipeObj(PipeIndexFromRow(PipeRow)).NumberAndName(True, 3, False))
                             End If
                         Next PipeRow
                     End With
@@ -145,17 +145,17 @@ Partial Module Optimization
                     With InfoForm
                         If .LST_Info.Items.Count > 0 Then
                             For Cntr = 1 To 3
-                                .LST_Info.RENVEVIAListAdd("")
+                                .LST_Info.AFTListAdd("")
                             Next Cntr
                         End If
                         If .HelpTopic = 0 Then .HelpTopic = 2515
-                        .LST_Info.RENVEVIAListAdd("These pipes do not have a valid pipe range set name.")
-                        .LST_Info.RENVEVIAListAdd("The range set may have been renamed. Please choose a")
-                        .LST_Info.RENVEVIAListAdd("new range set for each pipe.")
-                        .LST_Info.RENVEVIAListAdd(" ")
+                        .LST_Info.AFTListAdd("These pipes do not have a valid pipe range set name.")
+                        .LST_Info.AFTListAdd("The range set may have been renamed. Please choose a")
+                        .LST_Info.AFTListAdd("new range set for each pipe.")
+                        .LST_Info.AFTListAdd(" ")
                         For PipeRow = 1 To MaxPipeIndex
                             If PipeRangeFlagBehavior(PipeIndexFromRow(PipeRow)) > 0 Then
-                                .LST_Info.RENVEVIAListAdd(PipeObj(PipeIndexFromRow(PipeRow)).NumberAndName(True, 3, False))
+                                .LST_Info.AFTListAdd(PipeObj(PipeIndexFromRow(PipeRow)).NumberAndName(True, 3, False))
                             End If
                         Next PipeRow
                     End With
@@ -183,22 +183,22 @@ Partial Module Optimization
             With InfoForm
                 If .LST_Info.Items.Count > 0 Then
                     For Cntr = 1 To 3
-                        .LST_Info.RENVEVIAListAdd("")
+                        .LST_Info.AFTListAdd("")
                     Next Cntr
                 End If
                 If .HelpTopic = 0 Then .HelpTopic = 3007
-                .LST_Info.RENVEVIAListAdd("These junctions are set to have their cost calculated")
-                .LST_Info.RENVEVIAListAdd("but are not part of the Custom Component Database.")
-                .LST_Info.RENVEVIAListAdd("Only items in the Custom Component Database can have")
-                .LST_Info.RENVEVIAListAdd("costs calculated. Please choose an item from the")
-                .LST_Info.RENVEVIAListAdd("Custom Component Database or choose Do Not Calculate")
-                .LST_Info.RENVEVIAListAdd("Costs for each of these junctions.")
-                .LST_Info.RENVEVIAListAdd(" ")
+                .LST_Info.AFTListAdd("These junctions are set to have their cost calculated")
+                .LST_Info.AFTListAdd("but are not part of the Custom Component Database.")
+                .LST_Info.AFTListAdd("Only items in the Custom Component Database can have")
+                .LST_Info.AFTListAdd("costs calculated. Please choose an item from the")
+                .LST_Info.AFTListAdd("Custom Component Database or choose Do Not Calculate")
+                .LST_Info.AFTListAdd("Costs for each of these junctions.")
+                .LST_Info.AFTListAdd(" ")
                 ' Junctions are listed in display row order. JctIndexFromRow must map rows 1 to
                 ' MaxJctIndex to valid junction indexes.
                 For JctRow = 1 To MaxJctIndex
                     If JctFlagBehavior(JctIndexFromRow(JctRow)) > 0 Then
-                        .LST_Info.RENVEVIAListAdd(JctObj(JctIndexFromRow(JctRow)).NumberAndName(True, 1, False))
+                        .LST_Info.AFTListAdd(JctObj(JctIndexFromRow(JctRow)).NumberAndName(True, 1, False))
                     End If
                 Next JctRow
             End With
@@ -259,16 +259,16 @@ Partial Module Optimization
                     With InfoForm
                         If .LST_Info.Items.Count > 0 Then
                             For Cntr = 1 To 3
-                                .LST_Info.RENVEVIAListAdd("")
+                                .LST_Info.AFTListAdd("")
                             Next Cntr
                         End If
                         If .HelpTopic = 0 Then .HelpTopic = 3008
-                        .LST_Info.RENVEVIAListAdd("There is no cost data for energy available. The optimization")
-                        .LST_Info.RENVEVIAListAdd("costs include operation however, there is no data to calculate")
-                        .LST_Info.RENVEVIAListAdd("the cost of power of the pumps. Please add energy costs to a")
-                        .LST_Info.RENVEVIAListAdd("cost database and then select the Energy Cost item for that")
-                        .LST_Info.RENVEVIAListAdd("database in the Database Manager.")
-                        .LST_Info.RENVEVIAListAdd(" ")
+                        .LST_Info.AFTListAdd("There is no cost data for energy available. The optimization")
+                        .LST_Info.AFTListAdd("costs include operation however, there is no data to calculate")
+                        .LST_Info.AFTListAdd("the cost of power of the pumps. Please add energy costs to a")
+                        .LST_Info.AFTListAdd("cost database and then select the Energy Cost item for that")
+                        .LST_Info.AFTListAdd("database in the Database Manager.")
+                        .LST_Info.AFTListAdd(" ")
                     End With
                     Diagnostic = Diagnostic + 4
                 End If
@@ -302,18 +302,18 @@ Partial Module Optimization
                     With InfoForm
                         If .LST_Info.Items.Count > 0 Then
                             For Cntr = 1 To 3
-                                .LST_Info.RENVEVIAListAdd("")
+                                .LST_Info.AFTListAdd("")
                             Next Cntr
                         End If
                         ' This section and the next leave HelpTopic unchanged.
-                        .LST_Info.RENVEVIAListAdd("These pipes are linked as a dependent design case, however,")
-                        .LST_Info.RENVEVIAListAdd("the pipe to which they are linked does not have the same data.")
-                        .LST_Info.RENVEVIAListAdd("Please examine the data and ensure the pipes are")
-                        .LST_Info.RENVEVIAListAdd("the same.")
-                        .LST_Info.RENVEVIAListAdd(" ")
+                        .LST_Info.AFTListAdd("These pipes are linked as a dependent design case, however,")
+                        .LST_Info.AFTListAdd("the pipe to which they are linked does not have the same data.")
+                        .LST_Info.AFTListAdd("Please examine the data and ensure the pipes are")
+                        .LST_Info.AFTListAdd("the same.")
+                        .LST_Info.AFTListAdd(" ")
                         For PipeRow = 1 To MaxPipeIndex
                             If PipeRangeFlagBehavior(PipeIndexFromRow(PipeRow)) > 0 Then
-                                .LST_Info.RENVEVIAListAdd(PipeObj(PipeIndexFromRow(PipeRow)).NumberAndName(True, 3, False))
+                                .LST_Info.AFTListAdd(PipeObj(PipeIndexFromRow(PipeRow)).NumberAndName(True, 3, False))
                             End If
                         Next PipeRow
                     End With
@@ -369,21 +369,21 @@ Partial Module Optimization
                     With InfoForm
                         If .LST_Info.Items.Count > 0 Then
                             For Cntr = 1 To 3
-                                .LST_Info.RENVEVIAListAdd("")
+                                .LST_Info.AFTListAdd("")
                             Next Cntr
                         End If
-                        .LST_Info.RENVEVIAListAdd("These junctions are in a dependent design case, however,")
-                        .LST_Info.RENVEVIAListAdd("one of the following problems exists: 1) The junction types")
-                        .LST_Info.RENVEVIAListAdd("are not the same, 2) The usage fraction for pumps is greater")
-                        .LST_Info.RENVEVIAListAdd("than one, or 3) Cost information is requested for the")
-                        .LST_Info.RENVEVIAListAdd("junctions in both the Dependent Design Case and the Primary")
-                        .LST_Info.RENVEVIAListAdd("Design Case.")
-                        .LST_Info.RENVEVIAListAdd(" ")
-                        .LST_Info.RENVEVIAListAdd("Please examine the data and correct the problems.")
-                        .LST_Info.RENVEVIAListAdd(" ")
+                        .LST_Info.AFTListAdd("These junctions are in a dependent design case, however,")
+                        .LST_Info.AFTListAdd("one of the following problems exists: 1) The junction types")
+                        .LST_Info.AFTListAdd("are not the same, 2) The usage fraction for pumps is greater")
+                        .LST_Info.AFTListAdd("than one, or 3) Cost information is requested for the")
+                        .LST_Info.AFTListAdd("junctions in both the Dependent Design Case and the Primary")
+                        .LST_Info.AFTListAdd("Design Case.")
+                        .LST_Info.AFTListAdd(" ")
+                        .LST_Info.AFTListAdd("Please examine the data and correct the problems.")
+                        .LST_Info.AFTListAdd(" ")
                         For JctRow = 1 To MaxJctIndex
                             If JctFlagBehavior(JctIndexFromRow(JctRow)) > 0 Then
-                                .LST_Info.RENVEVIAListAdd(JctObj(JctIndexFromRow(JctRow)).NumberAndName(True, 1, False))
+                                .LST_Info.AFTListAdd(JctObj(JctIndexFromRow(JctRow)).NumberAndName(True, 1, False))
                             End If
                         Next JctRow
                     End With
@@ -438,20 +438,20 @@ Partial Module Optimization
             With InfoForm
                 If .LST_Info.Items.Count > 0 Then
                     For Cntr = 1 To 3
-                        .LST_Info.RENVEVIAListAdd("")
+                        .LST_Info.AFTListAdd("")
                     Next Cntr
                 End If
                 If .HelpTopic = 0 Then .HelpTopic = 3009
-                .LST_Info.RENVEVIAListAdd("These junctions are set to have their cost calculated")
-                .LST_Info.RENVEVIAListAdd("based on a group. However, the group specified does not")
-                .LST_Info.RENVEVIAListAdd("exist or is not valid or the junction is not a member")
-                .LST_Info.RENVEVIAListAdd("of the group. Please choose a valid group")
-                .LST_Info.RENVEVIAListAdd("on the Optimization tab of the Properties Window")
-                .LST_Info.RENVEVIAListAdd("for each of these junctions.")
-                .LST_Info.RENVEVIAListAdd(" ")
+                .LST_Info.AFTListAdd("These junctions are set to have their cost calculated")
+                .LST_Info.AFTListAdd("based on a group. However, the group specified does not")
+                .LST_Info.AFTListAdd("exist or is not valid or the junction is not a member")
+                .LST_Info.AFTListAdd("of the group. Please choose a valid group")
+                .LST_Info.AFTListAdd("on the Optimization tab of the Properties Window")
+                .LST_Info.AFTListAdd("for each of these junctions.")
+                .LST_Info.AFTListAdd(" ")
                 For JctRow = 1 To MaxJctIndex
                     If JctFlagBehavior(JctIndexFromRow(JctRow)) > 0 Then
-                        .LST_Info.RENVEVIAListAdd(JctObj(JctIndexFromRow(JctRow)).NumberAndName(True, 1, False))
+                        .LST_Info.AFTListAdd(JctObj(JctIndexFromRow(JctRow)).NumberAndName(True, 1, False))
                     End If
                 Next JctRow
             End With
@@ -520,19 +520,19 @@ Partial Module Optimization
             With InfoForm
                 If .LST_Info.Items.Count > 0 Then
                     For Cntr = 1 To 3
-                        .LST_Info.RENVEVIAListAdd("")
+                        .LST_Info.AFTListAdd("")
                     Next Cntr
                 End If
                 If .HelpTopic = 0 Then .HelpTopic = 3009
-                .LST_Info.RENVEVIAListAdd("The junctions in these groups do not all specify the")
-                .LST_Info.RENVEVIAListAdd("same cost group dependency. Please choose the same")
-                .LST_Info.RENVEVIAListAdd("group on the Optimization tab of the Properties")
-                .LST_Info.RENVEVIAListAdd("Window for each of the junctions in the group.")
-                .LST_Info.RENVEVIAListAdd(" ")
+                .LST_Info.AFTListAdd("The junctions in these groups do not all specify the")
+                .LST_Info.AFTListAdd("same cost group dependency. Please choose the same")
+                .LST_Info.AFTListAdd("group on the Optimization tab of the Properties")
+                .LST_Info.AFTListAdd("Window for each of the junctions in the group.")
+                .LST_Info.AFTListAdd(" ")
                 ' This section lists group names, not junctions.
                 For GrpIndex = 1 To COMPDATA.WkspGroups.NumGroups
                     If GroupTarget(GrpIndex) > 0 Then
-                        .LST_Info.RENVEVIAListAdd(COMPDATA.WkspGroups(GrpIndex).GroupName)
+                        .LST_Info.AFTListAdd(COMPDATA.WkspGroups(GrpIndex).GroupName)
                     End If
                 Next GrpIndex
             End With

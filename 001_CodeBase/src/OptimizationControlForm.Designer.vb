@@ -20,18 +20,18 @@
 	Public ToolTip1 As System.Windows.Forms.ToolTip
 	Public WithEvents OPT_EnergyCostSource_ThisInformation As System.Windows.Forms.RadioButton
 	Public WithEvents OPT_EnergyCostSource_CostDatabases As System.Windows.Forms.RadioButton
-	Public WithEvents CMB_EnergyMonetaryUnit As RENVEVIAComboBox
-	Public WithEvents CMB_EnergyCostPerUnits As RENVEVIAComboBox
+	Public WithEvents CMB_EnergyMonetaryUnit As AFTComboBox
+	Public WithEvents CMB_EnergyCostPerUnits As AFTComboBox
 	Public WithEvents TXT_EnergyCost As System.Windows.Forms.TextBox
 	Public WithEvents LBL_EnergyExplanation As System.Windows.Forms.Label
 	Public WithEvents LBL_EnergyPer As System.Windows.Forms.Label
 	Public WithEvents LBL_EnergyCost As System.Windows.Forms.Label
 	Public WithEvents FRM_EnergyCost As System.Windows.Forms.GroupBox
 	Public WithEvents TXT_MaxInitialCost As System.Windows.Forms.TextBox
-	Public WithEvents CMB_RatePerPeriod As RENVEVIAComboBox
+	Public WithEvents CMB_RatePerPeriod As AFTComboBox
 	Public WithEvents TXT_InflationRate As System.Windows.Forms.TextBox
 	Public WithEvents TXT_InterestRate As System.Windows.Forms.TextBox
-	Public WithEvents CMB_SystemLifeUnits As RENVEVIAComboBox
+	Public WithEvents CMB_SystemLifeUnits As AFTComboBox
 	Public WithEvents TXT_Life As System.Windows.Forms.TextBox
 	Public WithEvents LBL_Percent_Inflation As System.Windows.Forms.Label
 	Public WithEvents LBL_Percent_Interest As System.Windows.Forms.Label
@@ -48,7 +48,7 @@
 	Public WithEvents OPT_Strategy_GradientBased As System.Windows.Forms.RadioButton
 	Public WithEvents BTN_Advanced As System.Windows.Forms.Button
 	Public WithEvents BTN_Default As System.Windows.Forms.Button
-	Public WithEvents CMB_OptimizationMethod As RENVEVIAComboBox
+	Public WithEvents CMB_OptimizationMethod As AFTComboBox
 	Public WithEvents LBL_OptimizationMethod As System.Windows.Forms.Label
 	Public WithEvents FRM_Parameters As System.Windows.Forms.GroupBox
 	Public WithEvents OPT_Optimize_DoNotOptimize As System.Windows.Forms.RadioButton
@@ -58,11 +58,11 @@
 	Public WithEvents FRM_Optimize As System.Windows.Forms.GroupBox
 	Public WithEvents CHK_DependentDesignCase As System.Windows.Forms.CheckBox
 	Public WithEvents PIC_ButtonImage As System.Windows.Forms.PictureBox
-	Public WithEvents LST_ObjectivesExclusive As RENVEVIAListBox
+	Public WithEvents LST_ObjectivesExclusive As AFTListBox
 	Public WithEvents OPT_Objective_Maximize As System.Windows.Forms.RadioButton
 	Public WithEvents OPT_Objective_Minimize As System.Windows.Forms.RadioButton
-	Public WithEvents LST_Objectives As RENVEVIACheckedListBox
-	Public WithEvents CMB_ObjectiveType As RENVEVIAComboBox
+	Public WithEvents LST_Objectives As AFTCheckedListBox
+	Public WithEvents CMB_ObjectiveType As AFTComboBox
 	Public WithEvents FRM_Objective As System.Windows.Forms.GroupBox
 	Public WithEvents BTN_OK As System.Windows.Forms.Button
 	Public WithEvents BTN_Cancel As System.Windows.Forms.Button
@@ -78,7 +78,7 @@
     Friend WithEvents mMaximumInitialCost As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mAllData As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mEnergyCosts As System.Windows.Forms.ToolStripMenuItem
-    Public WithEvents CMB_MaxInitialCostUnits As RENVEVIAComboBox
+    Public WithEvents CMB_MaxInitialCostUnits As AFTComboBox
     Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
 	'NOTE: The following procedure is required by the Windows Form Designer
@@ -91,19 +91,19 @@
 		Me.FRM_EnergyCost = New System.Windows.Forms.GroupBox()
 		Me.OPT_EnergyCostSource_ThisInformation = New System.Windows.Forms.RadioButton()
 		Me.OPT_EnergyCostSource_CostDatabases = New System.Windows.Forms.RadioButton()
-		Me.CMB_EnergyMonetaryUnit = New RENVEVIAComboBox()
-		Me.CMB_EnergyCostPerUnits = New RENVEVIAComboBox()
+		Me.CMB_EnergyMonetaryUnit = New AFTComboBox()
+		Me.CMB_EnergyCostPerUnits = New AFTComboBox()
 		Me.TXT_EnergyCost = New System.Windows.Forms.TextBox()
 		Me.LBL_EnergyExplanation = New System.Windows.Forms.Label()
 		Me.LBL_EnergyPer = New System.Windows.Forms.Label()
 		Me.LBL_EnergyCost = New System.Windows.Forms.Label()
 		Me.FRM_SystemLife = New System.Windows.Forms.GroupBox()
-		Me.CMB_MaxInitialCostUnits = New RENVEVIAComboBox()
+		Me.CMB_MaxInitialCostUnits = New AFTComboBox()
 		Me.TXT_MaxInitialCost = New System.Windows.Forms.TextBox()
-		Me.CMB_RatePerPeriod = New RENVEVIAComboBox()
+		Me.CMB_RatePerPeriod = New AFTComboBox()
 		Me.TXT_InflationRate = New System.Windows.Forms.TextBox()
 		Me.TXT_InterestRate = New System.Windows.Forms.TextBox()
-		Me.CMB_SystemLifeUnits = New RENVEVIAComboBox()
+		Me.CMB_SystemLifeUnits = New AFTComboBox()
 		Me.TXT_Life = New System.Windows.Forms.TextBox()
 		Me.LBL_Percent_Inflation = New System.Windows.Forms.Label()
 		Me.LBL_Percent_Interest = New System.Windows.Forms.Label()
@@ -120,7 +120,7 @@
 		Me.OPT_Strategy_GradientBased = New System.Windows.Forms.RadioButton()
 		Me.BTN_Advanced = New System.Windows.Forms.Button()
 		Me.BTN_Default = New System.Windows.Forms.Button()
-		Me.CMB_OptimizationMethod = New RENVEVIAComboBox()
+		Me.CMB_OptimizationMethod = New AFTComboBox()
 		Me.LBL_OptimizationMethod = New System.Windows.Forms.Label()
 		Me.FRM_Optimize = New System.Windows.Forms.GroupBox()
 		Me.OPT_Optimize_DoNotOptimize = New System.Windows.Forms.RadioButton()
@@ -130,11 +130,11 @@
 		Me.CHK_DependentDesignCase = New System.Windows.Forms.CheckBox()
 		Me.PIC_ButtonImage = New System.Windows.Forms.PictureBox()
 		Me.FRM_Objective = New System.Windows.Forms.GroupBox()
-		Me.LST_ObjectivesExclusive = New RENVEVIAListBox()
+		Me.LST_ObjectivesExclusive = New AFTListBox()
 		Me.OPT_Objective_Maximize = New System.Windows.Forms.RadioButton()
 		Me.OPT_Objective_Minimize = New System.Windows.Forms.RadioButton()
-		Me.LST_Objectives = New RENVEVIACheckedListBox()
-		Me.CMB_ObjectiveType = New RENVEVIAComboBox()
+		Me.LST_Objectives = New AFTCheckedListBox()
+		Me.CMB_ObjectiveType = New AFTComboBox()
 		Me.BTN_OK = New System.Windows.Forms.Button()
 		Me.BTN_Cancel = New System.Windows.Forms.Button()
 		Me.BTN_Help = New System.Windows.Forms.Button()

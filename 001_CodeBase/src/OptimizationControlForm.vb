@@ -33,7 +33,7 @@ Friend Class OptimizationControlForm
 		' Load System Life Data
 		If UnitsExist(CostSettings.SystemLifeUnits) Then
             TXT_Life.Text = ConvertToString(CostSettings.SystemLife)
-			CMB_SystemLifeUnits.RENVEVIAListSetSelectedItem(CostSettings.SystemLifeUnits, True)
+			CMB_SystemLifeUnits.AFTListSetSelectedItem(CostSettings.SystemLifeUnits, True)
 		Else
 			' Clear out field
 			TXT_Life.Text = ""
@@ -426,7 +426,7 @@ Friend Class OptimizationControlForm
             If Err.Number Then
                 ErrorResponse = "The following error occurred while reading file:" & vbCrLf & vbCrLf
                 ErrorResponse = ErrorResponse & Space(6) & CMDialogErrorCheck(Err.Number)
-                MsgBox(ErrorResponse, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+                MsgBox(ErrorResponse, MsgBoxStyle.Exclamation, AFTAppName)
                 Exit Sub
             Else
                 ' Set Cursor here to Indicate Loading
@@ -494,7 +494,7 @@ Friend Class OptimizationControlForm
             If Err.Number Then
                 ErrorResponse = "The following error occurred while saving to file:" & vbCrLf & vbCrLf
                 ErrorResponse = ErrorResponse & Space(6) & CMDialogErrorCheck(Err.Number)
-                MsgBox(ErrorResponse, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+                MsgBox(ErrorResponse, MsgBoxStyle.Exclamation, AFTAppName)
                 Exit Sub
             Else
                 ' Set Cursor here to Indicate Loading
@@ -546,7 +546,7 @@ Friend Class OptimizationControlForm
         Dim ObjectiveCostType As Integer
         Dim iCostType As optobjCostTypeEnum
 
-        ObjectiveCostType = CMB_ObjectiveType.RENVEVIAListSelectedValue()
+        ObjectiveCostType = CMB_ObjectiveType.AFTListSelectedValue()
 
         ' Do not allow Cost Calculation or Energy Information only option to be selected
         ' if not a Monetary Cost Calculation Objective. (Will want to do a VALIDITY CHECK
@@ -567,15 +567,15 @@ Friend Class OptimizationControlForm
                         ' Relies on the cost type enum keeping Material through ShippingCost as
                         ' one continuous range. Operation is added separately after it.
                         For iCostType = optobjCostTypeEnum.optobjCostTypeMaterial To optobjCostTypeEnum.optobjCostTypeShippingCost
-                            .RENVEVIAListAdd(GetObjectiveCostTypeName(iCostType, False), iCostType)
+                            .AFTListAdd(GetObjectiveCostTypeName(iCostType, False), iCostType)
                         Next iCostType
                     End If
-                    .RENVEVIAListAdd(GetObjectiveCostTypeName(optobjCostTypeEnum.optobjCostTypeOperation, False), optobjCostTypeEnum.optobjCostTypeOperation)
+                    .AFTListAdd(GetObjectiveCostTypeName(optobjCostTypeEnum.optobjCostTypeOperation, False), optobjCostTypeEnum.optobjCostTypeOperation)
                     .BindEnd()
                     ' Energy-only use lists just the operation cost and checks it, so
                     ' SystemLifeEnabled and EnergyFixedCostRequired can become true.
                     If FormUsage = optctrlFormUsageEnergyOnly Then
-                        .SetItemChecked(.RENVEVIAListGetIndex(GetObjectiveCostTypeName(optobjCostTypeEnum.optobjCostTypeOperation, False)), True)
+                        .SetItemChecked(.AFTListGetIndex(GetObjectiveCostTypeName(optobjCostTypeEnum.optobjCostTypeOperation, False)), True)
                     End If
                     .Visible = True
                 End With
@@ -594,7 +594,7 @@ Friend Class OptimizationControlForm
                     .BindStart()
                     ' Populate List
                     For iCostType = optobjCostTypeEnum.optobjCostTypeFlowVolume To optobjCostTypeEnum.optobjCostTypeReynoldsNumber
-                        .RENVEVIAListAdd(GetObjectiveCostTypeName(iCostType, False), iCostType)
+                        .AFTListAdd(GetObjectiveCostTypeName(iCostType, False), iCostType)
                     Next iCostType
                     .Visible = True
                     .BindEnd()
@@ -804,7 +804,7 @@ Friend Class OptimizationControlForm
         End Select
         ' Gives -1 (no selection) when the stored method is not in the list built for the current
         ' strategy and sizing type.
-        CMB_OptimizationMethod.SelectedIndex = CMB_OptimizationMethod.RENVEVIAListGetIndex(OptimizationData.Method)
+        CMB_OptimizationMethod.SelectedIndex = CMB_OptimizationMethod.AFTListGetIndex(OptimizationData.Method)
 
         ' Objective
         Select Case OptimizationData.MinMaxFlag
@@ -818,21 +818,21 @@ Friend Class OptimizationControlForm
         ' LST_Objectives or LST_ObjectivesExclusive, which the loops below then check by value.
         LoadOptimizationObjectives(False)
 
-        CMB_ObjectiveType.SelectedIndex = CMB_ObjectiveType.RENVEVIAListGetIndex(CInt(OptimizationData.ObjectiveCategory))
+        CMB_ObjectiveType.SelectedIndex = CMB_ObjectiveType.AFTListGetIndex(CInt(OptimizationData.ObjectiveCategory))
         ' A stored category that is not offered falls back to the first entry, which is Monetary.
         If CMB_ObjectiveType.SelectedIndex = -1 Then CMB_ObjectiveType.SelectedIndex = 0
         If OptimizationData.ObjectiveCategory = optobjCategoryEnum.optobjCatMonetary Then
-            For ObjectiveIndex = 0 To LST_Objectives.RENVEVIAList.Count - 1
+            For ObjectiveIndex = 0 To LST_Objectives.AFTList.Count - 1
                 For ObjectiveTypeIndex = 1 To OptimizationData.NumObjectiveCostTypes
-                    If LST_Objectives.RENVEVIAList.Item(ObjectiveIndex).Value = CInt(OptimizationData.ObjectiveCostType(ObjectiveTypeIndex)) Then
+                    If LST_Objectives.AFTList.Item(ObjectiveIndex).Value = CInt(OptimizationData.ObjectiveCostType(ObjectiveTypeIndex)) Then
                         LST_Objectives.SetItemChecked(ObjectiveIndex, True)
                     End If
                 Next ObjectiveTypeIndex
             Next ObjectiveIndex
         Else
-            For ObjectiveIndex = 0 To LST_ObjectivesExclusive.RENVEVIAList.Count - 1
+            For ObjectiveIndex = 0 To LST_ObjectivesExclusive.AFTList.Count - 1
                 For ObjectiveTypeIndex = 1 To OptimizationData.NumObjectiveCostTypes
-                    If LST_ObjectivesExclusive.RENVEVIAList.Item(ObjectiveIndex).Value = CInt(OptimizationData.ObjectiveCostType(ObjectiveTypeIndex)) Then
+                    If LST_ObjectivesExclusive.AFTList.Item(ObjectiveIndex).Value = CInt(OptimizationData.ObjectiveCostType(ObjectiveTypeIndex)) Then
                         LST_ObjectivesExclusive.SetSelected(ObjectiveIndex, True)
                     End If
                 Next ObjectiveTypeIndex
@@ -875,20 +875,20 @@ Friend Class OptimizationControlForm
 
         LoadOptimizationObjectives(EnergyOnly)
 
-        CMB_ObjectiveType.SelectedIndex = CMB_ObjectiveType.RENVEVIAListGetIndex(CInt(CostSettings.CostDataType))
+        CMB_ObjectiveType.SelectedIndex = CMB_ObjectiveType.AFTListGetIndex(CInt(CostSettings.CostDataType))
         If CMB_ObjectiveType.SelectedIndex = -1 Then CMB_ObjectiveType.SelectedIndex = 0
         If CostSettings.CostDataType = optobjCategoryEnum.optobjCatMonetary Then
-            For ObjectiveIndex = 0 To LST_Objectives.RENVEVIAList.Count - 1
+            For ObjectiveIndex = 0 To LST_Objectives.AFTList.Count - 1
                 For ObjectiveTypeIndex = 1 To CostSettings.NumCostTypes
-                    If LST_Objectives.RENVEVIAList.Item(ObjectiveIndex).Value = CInt(CostSettings.CostType(ObjectiveTypeIndex)) Then
+                    If LST_Objectives.AFTList.Item(ObjectiveIndex).Value = CInt(CostSettings.CostType(ObjectiveTypeIndex)) Then
                         LST_Objectives.SetItemChecked(ObjectiveIndex, True)
                     End If
                 Next ObjectiveTypeIndex
             Next ObjectiveIndex
         Else
-            For ObjectiveIndex = 0 To LST_ObjectivesExclusive.RENVEVIAList.Count - 1
+            For ObjectiveIndex = 0 To LST_ObjectivesExclusive.AFTList.Count - 1
                 For ObjectiveTypeIndex = 1 To CostSettings.NumCostTypes
-                    If LST_ObjectivesExclusive.RENVEVIAList.Item(ObjectiveIndex).Value = CInt(CostSettings.CostType(ObjectiveTypeIndex)) Then
+                    If LST_ObjectivesExclusive.AFTList.Item(ObjectiveIndex).Value = CInt(CostSettings.CostType(ObjectiveTypeIndex)) Then
                         LST_ObjectivesExclusive.SetSelected(ObjectiveIndex, True)
                     End If
                 Next ObjectiveTypeIndex
@@ -925,26 +925,26 @@ Friend Class OptimizationControlForm
         With CMB_OptimizationMethod
             ' The method is kept as it was when nothing is selected, for example when the list is
             ' empty for the current strategy.
-            If .SelectedIndex >= 0 Then OptimizationData.Method = CMB_OptimizationMethod.RENVEVIAListSelectedValue()
+            If .SelectedIndex >= 0 Then OptimizationData.Method = CMB_OptimizationMethod.AFTListSelectedValue()
         End With
         ' Objective Frame
         OptimizationData.MinMaxFlag = GetOption(FRM_Objective, -1)
-        OptimizationData.ObjectiveCategory = CType(CMB_ObjectiveType.RENVEVIAListSelectedValue(), optobjCategoryEnum)
+        OptimizationData.ObjectiveCategory = CType(CMB_ObjectiveType.AFTListSelectedValue(), optobjCategoryEnum)
         ' The count is reset and rebuilt, so the array is filled from index 1 in list order.
         ' Entries beyond the new count keep old values.
         OptimizationData.NumObjectiveCostTypes = 0
         If OptimizationData.ObjectiveCategory = optobjCategoryEnum.optobjCatMonetary Then
-            For ObjectiveIndex = 0 To LST_Objectives.RENVEVIAList.Count - 1
+            For ObjectiveIndex = 0 To LST_Objectives.AFTList.Count - 1
                 If LST_Objectives.GetItemChecked(ObjectiveIndex) Then ' = 1 = True
                     OptimizationData.NumObjectiveCostTypes = OptimizationData.NumObjectiveCostTypes + 1
-                    OptimizationData.ObjectiveCostType(OptimizationData.NumObjectiveCostTypes) = LST_Objectives.RENVEVIAList.Item(ObjectiveIndex).Value
+                    OptimizationData.ObjectiveCostType(OptimizationData.NumObjectiveCostTypes) = LST_Objectives.AFTList.Item(ObjectiveIndex).Value
                 End If
             Next ObjectiveIndex
         Else
-            For ObjectiveIndex = 0 To LST_ObjectivesExclusive.RENVEVIAList.Count - 1
+            For ObjectiveIndex = 0 To LST_ObjectivesExclusive.AFTList.Count - 1
                 If LST_ObjectivesExclusive.GetSelected(ObjectiveIndex) Then
                     OptimizationData.NumObjectiveCostTypes = OptimizationData.NumObjectiveCostTypes + 1
-                    OptimizationData.ObjectiveCostType(OptimizationData.NumObjectiveCostTypes) = LST_ObjectivesExclusive.RENVEVIAList.Item(ObjectiveIndex).Value
+                    OptimizationData.ObjectiveCostType(OptimizationData.NumObjectiveCostTypes) = LST_ObjectivesExclusive.AFTList.Item(ObjectiveIndex).Value
                 End If
             Next ObjectiveIndex
         End If
@@ -1001,20 +1001,20 @@ Friend Class OptimizationControlForm
             Case 1
                 CostSettings.CostLevel = 2
         End Select
-        CostSettings.CostDataType = CType(CMB_ObjectiveType.RENVEVIAListSelectedValue(), optobjCategoryEnum)
+        CostSettings.CostDataType = CType(CMB_ObjectiveType.AFTListSelectedValue(), optobjCategoryEnum)
         CostSettings.NumCostTypes = 0
         If CostSettings.CostDataType = optobjCategoryEnum.optobjCatMonetary Then
-            For CostIndex = 0 To LST_Objectives.RENVEVIAList.Count - 1
+            For CostIndex = 0 To LST_Objectives.AFTList.Count - 1
                 If LST_Objectives.GetItemChecked(CostIndex) Then
                     CostSettings.NumCostTypes = CostSettings.NumCostTypes + 1
-                    CostSettings.CostType(CostSettings.NumCostTypes) = LST_Objectives.RENVEVIAList.Item(CostIndex).Value
+                    CostSettings.CostType(CostSettings.NumCostTypes) = LST_Objectives.AFTList.Item(CostIndex).Value
                 End If
             Next CostIndex
         Else
-            For CostIndex = 0 To LST_ObjectivesExclusive.RENVEVIAList.Count - 1
+            For CostIndex = 0 To LST_ObjectivesExclusive.AFTList.Count - 1
                 If LST_ObjectivesExclusive.GetSelected(CostIndex) Then
                     CostSettings.NumCostTypes = CostSettings.NumCostTypes + 1
-                    CostSettings.CostType(CostSettings.NumCostTypes) = LST_ObjectivesExclusive.RENVEVIAList.Item(CostIndex).Value
+                    CostSettings.CostType(CostSettings.NumCostTypes) = LST_ObjectivesExclusive.AFTList.Item(CostIndex).Value
                 End If
             Next CostIndex
         End If
@@ -1077,7 +1077,7 @@ Friend Class OptimizationControlForm
             For iOptType = optobjCategoryEnum.optobjCatMonetary To OptimizationType
                 ObjectiveText = GetObjectiveCategoryName(iOptType)
                 If Len(ObjectiveText) > 0 Then
-                    .RENVEVIAListAdd(ObjectiveText, CInt(iOptType))
+                    .AFTListAdd(ObjectiveText, CInt(iOptType))
                 End If
             Next iOptType
 
@@ -1099,8 +1099,8 @@ Friend Class OptimizationControlForm
         ' That is when objective is Operational Cost or fixed cost or present worth include.
         With LST_Objectives
             If .Visible Then
-                For TestIndex = 0 To .RENVEVIAList.Count - 1
-                    Select Case LST_Objectives.RENVEVIAList.Item(TestIndex).Value
+                For TestIndex = 0 To .AFTList.Count - 1
+                    Select Case LST_Objectives.AFTList.Item(TestIndex).Value
                         Case CInt(optobjCostTypeEnum.optobjCostTypeFixedCost), CInt(optobjCostTypeEnum.optobjCostTypeOperation)
                             If .GetItemChecked(TestIndex) Then ' = 1 = True
                                 SystemLifeEnabled = True
@@ -1127,8 +1127,8 @@ Friend Class OptimizationControlForm
         ' That is when objective is Operational Cost and the fixed energy cost is used.
         With LST_Objectives
             If .Visible Then
-                For TestIndex = 0 To .RENVEVIAList.Count - 1
-                    Select Case LST_Objectives.RENVEVIAList.Item(TestIndex).Value
+                For TestIndex = 0 To .AFTList.Count - 1
+                    Select Case LST_Objectives.AFTList.Item(TestIndex).Value
                         Case optobjCostTypeEnum.optobjCostTypeOperation
                             If .GetItemChecked(TestIndex) Then ' = 1 = True
                                 If OPT_EnergyCostSource_ThisInformation.Checked Then ' use Energy Cost Rate
@@ -1161,7 +1161,7 @@ Friend Class OptimizationControlForm
 
         ' Get the old method selected
         If CMB_OptimizationMethod.SelectedIndex >= 0 Then
-            OldMethod = CMB_OptimizationMethod.RENVEVIAListSelectedValue()
+            OldMethod = CMB_OptimizationMethod.AFTListSelectedValue()
         Else
             OldMethod = -1
         End If
@@ -1174,32 +1174,32 @@ Friend Class OptimizationControlForm
                 Case 0
                     Select Case GetOption(FRM_Optimize, -1)
                         Case 2, 3
-                            .RENVEVIAListAdd(GetOptimizationMethodText(1, False), 1)
-                            .RENVEVIAListAdd(GetOptimizationMethodText(3, False), 3)
-                            .RENVEVIAListAdd(GetOptimizationMethodText(2, False), 2)
-                            .RENVEVIAListAdd(GetOptimizationMethodText(4, False), 4)
+                            .AFTListAdd(GetOptimizationMethodText(1, False), 1)
+                            .AFTListAdd(GetOptimizationMethodText(3, False), 3)
+                            .AFTListAdd(GetOptimizationMethodText(2, False), 2)
+                            .AFTListAdd(GetOptimizationMethodText(4, False), 4)
                     End Select
                     .BindEnd()
-                    .RENVEVIAListSetSelectedItem(GetOptimizationMethodText(1, False), True)
+                    .AFTListSetSelectedItem(GetOptimizationMethodText(1, False), True)
                 Case 1
                     Select Case GetOption(FRM_Optimize, -1)
                         Case 3
-                            .RENVEVIAListAdd(GetOptimizationMethodText(5, False), 5)
-                            .RENVEVIAListAdd(GetOptimizationMethodText(6, False), 6)
-                            .RENVEVIAListAdd(GetOptimizationMethodText(7, False), 7)
-                            .RENVEVIAListAdd(GetOptimizationMethodText(8, False), 8)
-                            .RENVEVIAListAdd(GetOptimizationMethodText(9, False), 9)
+                            .AFTListAdd(GetOptimizationMethodText(5, False), 5)
+                            .AFTListAdd(GetOptimizationMethodText(6, False), 6)
+                            .AFTListAdd(GetOptimizationMethodText(7, False), 7)
+                            .AFTListAdd(GetOptimizationMethodText(8, False), 8)
+                            .AFTListAdd(GetOptimizationMethodText(9, False), 9)
                             .BindEnd()
-                            .RENVEVIAListSetSelectedItem(GetOptimizationMethodText(6, False), True)
+                            .AFTListSetSelectedItem(GetOptimizationMethodText(6, False), True)
                     End Select
             End Select
             .BindEnd() ' This call effectively sorts the list.
             'Set the selected index to the prior selected method
             If OldMethod >= 0 And GetOption(FRM_Optimize, -1) >= 2 Then
-                OldListIndex = CMB_OptimizationMethod.RENVEVIAListGetIndex(OldMethod)
+                OldListIndex = CMB_OptimizationMethod.AFTListGetIndex(OldMethod)
                 If OldListIndex >= 0 Then
                     ' Use text to set correct value from list
-                    .RENVEVIAListSetSelectedItem(.RENVEVIAList.Item(.RENVEVIAListGetIndex(OldMethod)).Name, True)
+                    .AFTListSetSelectedItem(.AFTList.Item(.AFTListGetIndex(OldMethod)).Name, True)
                 End If
             End If
         End With
@@ -1283,7 +1283,7 @@ Friend Class OptimizationControlForm
 
         ' Getting the current objective selected.
         If CMB_ObjectiveType.SelectedIndex >= 0 Then
-            ObjectiveCostType = CMB_ObjectiveType.RENVEVIAListSelectedValue()
+            ObjectiveCostType = CMB_ObjectiveType.AFTListSelectedValue()
         Else
             ObjectiveCostType = optobjCategoryEnum.optobjCatMonetary
         End If
@@ -1393,7 +1393,7 @@ Friend Class OptimizationControlForm
 
         ' Getting the current objective selected.
         If CMB_ObjectiveType.SelectedIndex >= 0 Then
-            ObjectiveCostType = CMB_ObjectiveType.RENVEVIAListSelectedValue()
+            ObjectiveCostType = CMB_ObjectiveType.AFTListSelectedValue()
         Else
             ObjectiveCostType = optobjCategoryEnum.optobjCatMonetary
         End If
@@ -1500,7 +1500,7 @@ Friend Class OptimizationControlForm
 
         ' Getting the current objective selected.
         If CMB_ObjectiveType.SelectedIndex >= 0 Then
-            ObjectiveCostType = CMB_ObjectiveType.RENVEVIAListSelectedValue()
+            ObjectiveCostType = CMB_ObjectiveType.AFTListSelectedValue()
         Else
             ObjectiveCostType = optobjCategoryEnum.optobjCatMonetary
         End If
@@ -1606,7 +1606,7 @@ Friend Class OptimizationControlForm
 
         ' Getting the current objective selected.
         If Me.CMB_ObjectiveType.SelectedIndex >= 0 Then
-            ObjectiveCostType = CMB_ObjectiveType.RENVEVIAListSelectedValue()
+            ObjectiveCostType = CMB_ObjectiveType.AFTListSelectedValue()
         Else
             ObjectiveCostType = optobjCategoryEnum.optobjCatMonetary
         End If

@@ -24,17 +24,17 @@ Partial Class OptionsDispVisual
     Private Sub InitializeComponent()
         Me.LBL_VisualTheme = New System.Windows.Forms.Label()
         Me.FRM_TabStyles = New System.Windows.Forms.GroupBox()
-        Me.CMB_SecondaryTabs = New CodeBase.RENVEVIAComboBox()
+        Me.CMB_SecondaryTabs = New CodeBase.AFTComboBox()
         Me.LBL_SecondaryTabs = New System.Windows.Forms.Label()
-        Me.CMB_MainLevelTabs = New CodeBase.RENVEVIAComboBox()
+        Me.CMB_MainLevelTabs = New CodeBase.AFTComboBox()
         Me.LBL_MainLevelTabs = New System.Windows.Forms.Label()
-        Me.CMB_VisualTheme = New CodeBase.RENVEVIAComboBox()
+        Me.CMB_VisualTheme = New CodeBase.AFTComboBox()
         Me.FRM_OtherStyles = New System.Windows.Forms.GroupBox()
-        Me.CMB_GridStyle = New CodeBase.RENVEVIAComboBox()
+        Me.CMB_GridStyle = New CodeBase.AFTComboBox()
         Me.LBL_GridStyle = New System.Windows.Forms.Label()
-        Me.CMB_ToolboxStyle = New CodeBase.RENVEVIAComboBox()
+        Me.CMB_ToolboxStyle = New CodeBase.AFTComboBox()
         Me.LBL_ToolBoxStyle = New System.Windows.Forms.Label()
-        Me.CMB_StatusBarStyle = New CodeBase.RENVEVIAComboBox()
+        Me.CMB_StatusBarStyle = New CodeBase.AFTComboBox()
         Me.LBL_StatusBarStyle = New System.Windows.Forms.Label()
         Me.CHK_ShowRealTime = New System.Windows.Forms.CheckBox()
         Me.FRM_ScenarioPanelLocation = New System.Windows.Forms.GroupBox()
@@ -252,18 +252,18 @@ Partial Class OptionsDispVisual
     End Sub
     Friend WithEvents LBL_VisualTheme As System.Windows.Forms.Label
     Friend WithEvents FRM_TabStyles As System.Windows.Forms.GroupBox
-    Friend WithEvents CMB_VisualTheme As RENVEVIAComboBox
-    Friend WithEvents CMB_SecondaryTabs As RENVEVIAComboBox
+    Friend WithEvents CMB_VisualTheme As AFTComboBox
+    Friend WithEvents CMB_SecondaryTabs As AFTComboBox
     Friend WithEvents LBL_SecondaryTabs As System.Windows.Forms.Label
-    Friend WithEvents CMB_MainLevelTabs As RENVEVIAComboBox
+    Friend WithEvents CMB_MainLevelTabs As AFTComboBox
     Friend WithEvents LBL_MainLevelTabs As System.Windows.Forms.Label
     Friend WithEvents FRM_OtherStyles As System.Windows.Forms.GroupBox
-    Friend WithEvents CMB_ToolboxStyle As RENVEVIAComboBox
+    Friend WithEvents CMB_ToolboxStyle As AFTComboBox
     Friend WithEvents LBL_ToolBoxStyle As System.Windows.Forms.Label
-    Friend WithEvents CMB_StatusBarStyle As RENVEVIAComboBox
+    Friend WithEvents CMB_StatusBarStyle As AFTComboBox
     Friend WithEvents LBL_StatusBarStyle As System.Windows.Forms.Label
     Friend WithEvents CHK_ShowRealTime As System.Windows.Forms.CheckBox
-    Friend WithEvents CMB_GridStyle As RENVEVIAComboBox
+    Friend WithEvents CMB_GridStyle As AFTComboBox
     Friend WithEvents LBL_GridStyle As System.Windows.Forms.Label
     Friend WithEvents FRM_ScenarioPanelLocation As System.Windows.Forms.GroupBox
     Friend WithEvents OPT_ScenarioPanelLeft As System.Windows.Forms.RadioButton

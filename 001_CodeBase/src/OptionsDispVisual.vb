@@ -32,36 +32,36 @@ Friend Class OptionsDispVisual
         With CMB_VisualTheme
             .BindEnum(GetType(C1.Win.C1Command.VisualStyle))
             ' Drops the first entry by position, so it cannot be chosen as a theme.
-            .RENVEVIAList.RemoveAt(0)
-            .RENVEVIAListSetSelectedItem(FORMMenus.MDIStyle, True)
+            .AFTList.RemoveAt(0)
+            .AFTListSetSelectedItem(FORMMenus.MDIStyle, True)
         End With
 
         With CMB_MainLevelTabs
             .BindEnum(GetType(C1.Win.C1Command.TabStyleEnum))
-            .SelectedIndex = .RENVEVIAListGetIndex(FORMMenus.MDIMainTabStyle)
+            .SelectedIndex = .AFTListGetIndex(FORMMenus.MDIMainTabStyle)
         End With
 
         With CMB_SecondaryTabs
             .BindEnum(GetType(C1.Win.C1Command.TabStyleEnum))
-            .SelectedIndex = .RENVEVIAListGetIndex(FORMMenus.MDISecondaryTabStyle)
+            .SelectedIndex = .AFTListGetIndex(FORMMenus.MDISecondaryTabStyle)
         End With
 
         With CMB_GridStyle
             .BindEnum(GetType(C1.Win.C1FlexGrid.VisualStyle))
             ' Unlike the theme list, the entry removed here is found by looking up value 0, not by
             ' position.
-            .RENVEVIAList.RemoveAt(.RENVEVIAListGetIndex(0))
-            .RENVEVIAListSetSelectedItem(FORMMenus.GridStyle, True)
+            .AFTList.RemoveAt(.AFTListGetIndex(0))
+            .AFTListSetSelectedItem(FORMMenus.GridStyle, True)
         End With
 
         With CMB_StatusBarStyle
             .BindEnum(GetType(C1.Win.C1Ribbon.VisualStyle))
-            .RENVEVIAListSetSelectedItem(FORMMenus.MDIStatusBarStyle, True)
+            .AFTListSetSelectedItem(FORMMenus.MDIStatusBarStyle, True)
         End With
 
         With CMB_ToolboxStyle
             .BindEnum(GetType(RENVEVIAToolstripVisualStyle))
-            .SelectedIndex = .RENVEVIAListGetIndex(FORMMenus.WorkspaceToolBarStyle)
+            .SelectedIndex = .AFTListGetIndex(FORMMenus.WorkspaceToolBarStyle)
         End With
 
         ' Case Else also covers DockRight and any value not listed, so those show as right without
@@ -87,7 +87,7 @@ Friend Class OptionsDispVisual
 
     Private Sub CMB_MainLevelTabs_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CMB_MainLevelTabs.SelectedIndexChanged
         If LoadFlag = False Then
-            FORMMenus.MDIMainTabStyle = CMB_MainLevelTabs.RENVEVIAListSelectedValue
+            FORMMenus.MDIMainTabStyle = CMB_MainLevelTabs.AFTListSelectedValue
             ' Both lists are bound to the same enum, so the same index means the same style. This
             ' raises the secondary handler, which stores its own value and may call SetStyles
             ' again.
@@ -101,7 +101,7 @@ Friend Class OptionsDispVisual
 
     Private Sub CMB_SecondaryTabs_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CMB_SecondaryTabs.SelectedIndexChanged
         If LoadFlag = False Then
-            FORMMenus.MDISecondaryTabStyle = CMB_SecondaryTabs.RENVEVIAListSelectedValue
+            FORMMenus.MDISecondaryTabStyle = CMB_SecondaryTabs.AFTListSelectedValue
             If CHK_ShowRealTime.Checked Then
                 FORMMenus.SetStyles()
             End If
@@ -110,7 +110,7 @@ Friend Class OptionsDispVisual
 
     Private Sub CMB_VisualTheme_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CMB_VisualTheme.SelectedIndexChanged
         If LoadFlag = False Then
-            FORMMenus.MDIStyle = CMB_VisualTheme.RENVEVIAListSelectedValue
+            FORMMenus.MDIStyle = CMB_VisualTheme.AFTListSelectedValue
             ' Each theme also picks matching grid, status bar and toolbox entries and a workspace
             ' back colour. Setting those combos raises their own handlers, so their FORMMenus
             ' values are stored too, and SetStyles can run several times for one theme change.
@@ -118,84 +118,84 @@ Friend Class OptionsDispVisual
             ' bar entry and the toolbox entry.
             Select Case FORMMenus.MDIStyle
                 Case CType(2, C1.Win.C1Command.VisualStyle)
-                    CMB_GridStyle.SelectedIndex = CMB_GridStyle.RENVEVIAListGetIndex(5)
-                    CMB_StatusBarStyle.SelectedIndex = CMB_StatusBarStyle.RENVEVIAListGetIndex(5)
+                    CMB_GridStyle.SelectedIndex = CMB_GridStyle.AFTListGetIndex(5)
+                    CMB_StatusBarStyle.SelectedIndex = CMB_StatusBarStyle.AFTListGetIndex(5)
                     ' The status bar is styled directly here, even when live preview is off.
                     FORMMDI.SetSBRStyles(CType(5, C1.Win.C1Ribbon.VisualStyle))
                     FORMMenus.MDIBackColor = Color.FromArgb(187, 206, 230)
-                    CMB_ToolboxStyle.SelectedIndex = CMB_ToolboxStyle.RENVEVIAListGetIndex(1)
+                    CMB_ToolboxStyle.SelectedIndex = CMB_ToolboxStyle.AFTListGetIndex(1)
                 Case CType(3, C1.Win.C1Command.VisualStyle)
-                    CMB_GridStyle.SelectedIndex = CMB_GridStyle.RENVEVIAListGetIndex(7)
-                    CMB_StatusBarStyle.SelectedIndex = CMB_StatusBarStyle.RENVEVIAListGetIndex(4)
+                    CMB_GridStyle.SelectedIndex = CMB_GridStyle.AFTListGetIndex(7)
+                    CMB_StatusBarStyle.SelectedIndex = CMB_StatusBarStyle.AFTListGetIndex(4)
                     FORMMDI.SetSBRStyles(CType(4, C1.Win.C1Ribbon.VisualStyle))
                     FORMMenus.MDIBackColor = Color.FromArgb(113, 113, 113)
-                    CMB_ToolboxStyle.SelectedIndex = CMB_ToolboxStyle.RENVEVIAListGetIndex(2)
+                    CMB_ToolboxStyle.SelectedIndex = CMB_ToolboxStyle.AFTListGetIndex(2)
                 Case CType(4, C1.Win.C1Command.VisualStyle)
-                    CMB_GridStyle.SelectedIndex = CMB_GridStyle.RENVEVIAListGetIndex(6)
-                    CMB_StatusBarStyle.SelectedIndex = CMB_StatusBarStyle.RENVEVIAListGetIndex(6)
+                    CMB_GridStyle.SelectedIndex = CMB_GridStyle.AFTListGetIndex(6)
+                    CMB_StatusBarStyle.SelectedIndex = CMB_StatusBarStyle.AFTListGetIndex(6)
                     FORMMDI.SetSBRStyles(CType(6, C1.Win.C1Ribbon.VisualStyle))
                     FORMMenus.MDIBackColor = Color.FromArgb(227, 230, 232)
-                    CMB_ToolboxStyle.SelectedIndex = CMB_ToolboxStyle.RENVEVIAListGetIndex(3)
+                    CMB_ToolboxStyle.SelectedIndex = CMB_ToolboxStyle.AFTListGetIndex(3)
                 Case CType(5, C1.Win.C1Command.VisualStyle)
-                    CMB_GridStyle.SelectedIndex = CMB_GridStyle.RENVEVIAListGetIndex(2)
-                    CMB_StatusBarStyle.SelectedIndex = CMB_StatusBarStyle.RENVEVIAListGetIndex(2)
+                    CMB_GridStyle.SelectedIndex = CMB_GridStyle.AFTListGetIndex(2)
+                    CMB_StatusBarStyle.SelectedIndex = CMB_StatusBarStyle.AFTListGetIndex(2)
                     FORMMDI.SetSBRStyles(CType(2, C1.Win.C1Ribbon.VisualStyle))
                     FORMMenus.MDIBackColor = Color.FromArgb(191, 219, 255)
-                    CMB_ToolboxStyle.SelectedIndex = CMB_ToolboxStyle.RENVEVIAListGetIndex(4)
+                    CMB_ToolboxStyle.SelectedIndex = CMB_ToolboxStyle.AFTListGetIndex(4)
                 Case CType(6, C1.Win.C1Command.VisualStyle)
-                    CMB_GridStyle.SelectedIndex = CMB_GridStyle.RENVEVIAListGetIndex(4)
-                    CMB_StatusBarStyle.SelectedIndex = CMB_StatusBarStyle.RENVEVIAListGetIndex(1)
+                    CMB_GridStyle.SelectedIndex = CMB_GridStyle.AFTListGetIndex(4)
+                    CMB_StatusBarStyle.SelectedIndex = CMB_StatusBarStyle.AFTListGetIndex(1)
                     FORMMDI.SetSBRStyles(CType(1, C1.Win.C1Ribbon.VisualStyle))
                     FORMMenus.MDIBackColor = Color.FromArgb(83, 83, 83)
-                    CMB_ToolboxStyle.SelectedIndex = CMB_ToolboxStyle.RENVEVIAListGetIndex(5)
+                    CMB_ToolboxStyle.SelectedIndex = CMB_ToolboxStyle.AFTListGetIndex(5)
                 Case CType(7, C1.Win.C1Command.VisualStyle)
-                    CMB_GridStyle.SelectedIndex = CMB_GridStyle.RENVEVIAListGetIndex(3)
-                    CMB_StatusBarStyle.SelectedIndex = CMB_StatusBarStyle.RENVEVIAListGetIndex(3)
+                    CMB_GridStyle.SelectedIndex = CMB_GridStyle.AFTListGetIndex(3)
+                    CMB_StatusBarStyle.SelectedIndex = CMB_StatusBarStyle.AFTListGetIndex(3)
                     FORMMenus.MDIBackColor = Color.FromArgb(208, 212, 221)
                     FORMMDI.SetSBRStyles(CType(3, C1.Win.C1Ribbon.VisualStyle))
-                    CMB_ToolboxStyle.SelectedIndex = CMB_ToolboxStyle.RENVEVIAListGetIndex(6)
+                    CMB_ToolboxStyle.SelectedIndex = CMB_ToolboxStyle.AFTListGetIndex(6)
                 Case CType(8, C1.Win.C1Command.VisualStyle)
-                    CMB_GridStyle.SelectedIndex = CMB_GridStyle.RENVEVIAListGetIndex(2)
-                    CMB_StatusBarStyle.SelectedIndex = CMB_StatusBarStyle.RENVEVIAListGetIndex(2)
+                    CMB_GridStyle.SelectedIndex = CMB_GridStyle.AFTListGetIndex(2)
+                    CMB_StatusBarStyle.SelectedIndex = CMB_StatusBarStyle.AFTListGetIndex(2)
                     FORMMenus.MDIBackColor = Color.FromArgb(177, 204, 248)
                     FORMMDI.SetSBRStyles(CType(2, C1.Win.C1Ribbon.VisualStyle))
-                    CMB_ToolboxStyle.SelectedIndex = CMB_ToolboxStyle.RENVEVIAListGetIndex(7)
+                    CMB_ToolboxStyle.SelectedIndex = CMB_ToolboxStyle.AFTListGetIndex(7)
                 Case CType(9, C1.Win.C1Command.VisualStyle)
-                    CMB_GridStyle.SelectedIndex = CMB_GridStyle.RENVEVIAListGetIndex(3)
-                    CMB_StatusBarStyle.SelectedIndex = CMB_StatusBarStyle.RENVEVIAListGetIndex(3)
+                    CMB_GridStyle.SelectedIndex = CMB_GridStyle.AFTListGetIndex(3)
+                    CMB_StatusBarStyle.SelectedIndex = CMB_StatusBarStyle.AFTListGetIndex(3)
                     FORMMDI.SetSBRStyles(CType(3, C1.Win.C1Ribbon.VisualStyle))
                     FORMMenus.MDIBackColor = Color.FromArgb(227, 227, 193)
-                    CMB_ToolboxStyle.SelectedIndex = CMB_ToolboxStyle.RENVEVIAListGetIndex(8)
+                    CMB_ToolboxStyle.SelectedIndex = CMB_ToolboxStyle.AFTListGetIndex(8)
                 Case CType(10, C1.Win.C1Command.VisualStyle)
-                    CMB_GridStyle.SelectedIndex = CMB_GridStyle.RENVEVIAListGetIndex(3)
-                    CMB_StatusBarStyle.SelectedIndex = CMB_StatusBarStyle.RENVEVIAListGetIndex(3)
+                    CMB_GridStyle.SelectedIndex = CMB_GridStyle.AFTListGetIndex(3)
+                    CMB_StatusBarStyle.SelectedIndex = CMB_StatusBarStyle.AFTListGetIndex(3)
                     FORMMDI.SetSBRStyles(CType(3, C1.Win.C1Ribbon.VisualStyle))
                     FORMMenus.MDIBackColor = Color.FromArgb(231, 231, 239)
-                    CMB_ToolboxStyle.SelectedIndex = CMB_ToolboxStyle.RENVEVIAListGetIndex(9)
+                    CMB_ToolboxStyle.SelectedIndex = CMB_ToolboxStyle.AFTListGetIndex(9)
                 Case CType(11, C1.Win.C1Command.VisualStyle)
-                    CMB_GridStyle.SelectedIndex = CMB_GridStyle.RENVEVIAListGetIndex(1)
-                    CMB_StatusBarStyle.SelectedIndex = CMB_StatusBarStyle.RENVEVIAListGetIndex(3)
+                    CMB_GridStyle.SelectedIndex = CMB_GridStyle.AFTListGetIndex(1)
+                    CMB_StatusBarStyle.SelectedIndex = CMB_StatusBarStyle.AFTListGetIndex(3)
                     FORMMDI.SetSBRStyles(CType(7, C1.Win.C1Ribbon.VisualStyle))
                     FORMMenus.MDIBackColor = SystemColors.Control
-                    CMB_ToolboxStyle.SelectedIndex = CMB_ToolboxStyle.RENVEVIAListGetIndex(10)
+                    CMB_ToolboxStyle.SelectedIndex = CMB_ToolboxStyle.AFTListGetIndex(10)
                 Case CType(1, C1.Win.C1Command.VisualStyle)
-                    CMB_GridStyle.SelectedIndex = CMB_GridStyle.RENVEVIAListGetIndex(1)
-                    CMB_StatusBarStyle.SelectedIndex = CMB_StatusBarStyle.RENVEVIAListGetIndex(3)
+                    CMB_GridStyle.SelectedIndex = CMB_GridStyle.AFTListGetIndex(1)
+                    CMB_StatusBarStyle.SelectedIndex = CMB_StatusBarStyle.AFTListGetIndex(3)
                     FORMMDI.SetSBRStyles(CType(7, C1.Win.C1Ribbon.VisualStyle))
                     FORMMenus.MDIBackColor = SystemColors.Control
-                    CMB_ToolboxStyle.SelectedIndex = CMB_ToolboxStyle.RENVEVIAListGetIndex(10)
+                    CMB_ToolboxStyle.SelectedIndex = CMB_ToolboxStyle.AFTListGetIndex(10)
                 Case CType(13, C1.Win.C1Command.VisualStyle)
-                    CMB_GridStyle.SelectedIndex = CMB_GridStyle.RENVEVIAListGetIndex(1)
-                    CMB_StatusBarStyle.SelectedIndex = CMB_StatusBarStyle.RENVEVIAListGetIndex(3)
+                    CMB_GridStyle.SelectedIndex = CMB_GridStyle.AFTListGetIndex(1)
+                    CMB_StatusBarStyle.SelectedIndex = CMB_StatusBarStyle.AFTListGetIndex(3)
                     FORMMDI.SetSBRStyles(CType(7, C1.Win.C1Ribbon.VisualStyle))
                     FORMMenus.MDIBackColor = SystemColors.Control
-                    CMB_ToolboxStyle.SelectedIndex = CMB_ToolboxStyle.RENVEVIAListGetIndex(0)
+                    CMB_ToolboxStyle.SelectedIndex = CMB_ToolboxStyle.AFTListGetIndex(0)
                 Case Else
-                    CMB_GridStyle.SelectedIndex = CMB_GridStyle.RENVEVIAListGetIndex(1)
-                    CMB_StatusBarStyle.SelectedIndex = CMB_StatusBarStyle.RENVEVIAListGetIndex(7)
+                    CMB_GridStyle.SelectedIndex = CMB_GridStyle.AFTListGetIndex(1)
+                    CMB_StatusBarStyle.SelectedIndex = CMB_StatusBarStyle.AFTListGetIndex(7)
                     FORMMDI.SetSBRStyles(CType(7, C1.Win.C1Ribbon.VisualStyle))
                     FORMMenus.MDIBackColor = SystemColors.Control
-                    CMB_ToolboxStyle.SelectedIndex = CMB_ToolboxStyle.RENVEVIAListGetIndex(0)
+                    CMB_ToolboxStyle.SelectedIndex = CMB_ToolboxStyle.AFTListGetIndex(0)
             End Select
             Dim mFGHeadColor As Color
             Dim mFGFixedColorColor As Color
@@ -214,7 +214,7 @@ Friend Class OptionsDispVisual
 
     Private Sub CMB_StatusBarStyle_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CMB_StatusBarStyle.SelectedIndexChanged
         If LoadFlag = False Then
-            FORMMenus.MDIStatusBarStyle = CMB_StatusBarStyle.RENVEVIAListSelectedValue
+            FORMMenus.MDIStatusBarStyle = CMB_StatusBarStyle.AFTListSelectedValue
             If CHK_ShowRealTime.Checked Then
                 FORMMenus.SetStyles()
             End If
@@ -223,7 +223,7 @@ Friend Class OptionsDispVisual
 
     Private Sub CMB_GridStyle_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CMB_GridStyle.SelectedIndexChanged
         If LoadFlag = False Then
-            FORMMenus.GridStyle = CMB_GridStyle.RENVEVIAListSelectedValue
+            FORMMenus.GridStyle = CMB_GridStyle.AFTListSelectedValue
             If CHK_ShowRealTime.Checked Then
                 FORMMenus.SetStyles()
             End If
@@ -232,7 +232,7 @@ Friend Class OptionsDispVisual
 
     Private Sub CMB_ToolboxStyle_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CMB_ToolboxStyle.SelectedIndexChanged
         If LoadFlag = False Then
-            FORMMenus.WorkspaceToolBarStyle = CType(CMB_ToolboxStyle.RENVEVIAListSelectedValue, RENVEVIAToolstripVisualStyle)
+            FORMMenus.WorkspaceToolBarStyle = CType(CMB_ToolboxStyle.AFTListSelectedValue, RENVEVIAToolstripVisualStyle)
             ' The workspace toolstrip is restyled even when live preview is off. Only SetStyles
             ' depends on the checkbox.
             FORMWorkspace.SetToolstripStyle()

@@ -23,8 +23,8 @@ Partial Class OptionsParamPipeJct
 	'Do not modify it using the code editor.
 	<System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
 		Me.FRM_LossModel = New System.Windows.Forms.GroupBox
-		Me.CMB_DefaultMaterial = New CodeBase.RENVEVIAComboBox
-		Me.CMB_RoughnessType = New CodeBase.RENVEVIAComboBox
+		Me.CMB_DefaultMaterial = New CodeBase.AFTComboBox
+		Me.CMB_RoughnessType = New CodeBase.AFTComboBox
 		Me.CHK_UseLastPipeData = New System.Windows.Forms.CheckBox
 		Me.LBL_DefaultMaterial = New System.Windows.Forms.Label
 		Me.LBL_FrictionModel = New System.Windows.Forms.Label
@@ -33,7 +33,7 @@ Partial Class OptionsParamPipeJct
 		Me.OPT_ElevationSpecified_UseMostRecent = New System.Windows.Forms.RadioButton
 		Me.OPT_ElevationSpecified_Unspecified = New System.Windows.Forms.RadioButton
 		Me.OPT_ElevationSpecified_Specified = New System.Windows.Forms.RadioButton
-		Me.CMB_DefaultElevationUnits = New CodeBase.RENVEVIAComboBox
+		Me.CMB_DefaultElevationUnits = New CodeBase.AFTComboBox
 		Me.FRM_Design = New System.Windows.Forms.GroupBox
 		Me.TXT_DesignFactorHeatTransfer = New System.Windows.Forms.TextBox
 		Me.TXT_DesignFactorPump = New System.Windows.Forms.TextBox
@@ -441,8 +441,8 @@ Partial Class OptionsParamPipeJct
 
 	End Sub
 	Public WithEvents FRM_LossModel As System.Windows.Forms.GroupBox
-	Public WithEvents CMB_DefaultMaterial As CodeBase.RENVEVIAComboBox
-	Public WithEvents CMB_RoughnessType As CodeBase.RENVEVIAComboBox
+	Public WithEvents CMB_DefaultMaterial As CodeBase.AFTComboBox
+	Public WithEvents CMB_RoughnessType As CodeBase.AFTComboBox
 	Public WithEvents CHK_UseLastPipeData As System.Windows.Forms.CheckBox
 	Public WithEvents LBL_DefaultMaterial As System.Windows.Forms.Label
 	Public WithEvents LBL_FrictionModel As System.Windows.Forms.Label
@@ -450,7 +450,7 @@ Partial Class OptionsParamPipeJct
 	Public WithEvents OPT_ElevationSpecified_UseMostRecent As System.Windows.Forms.RadioButton
 	Public WithEvents OPT_ElevationSpecified_Unspecified As System.Windows.Forms.RadioButton
 	Public WithEvents OPT_ElevationSpecified_Specified As System.Windows.Forms.RadioButton
-	Public WithEvents CMB_DefaultElevationUnits As CodeBase.RENVEVIAComboBox
+	Public WithEvents CMB_DefaultElevationUnits As CodeBase.AFTComboBox
 	Public WithEvents TXT_DefaultElevation As System.Windows.Forms.TextBox
 	Public WithEvents FRM_Design As System.Windows.Forms.GroupBox
 	Public WithEvents TXT_DesignFactorHeatTransfer As System.Windows.Forms.TextBox

@@ -51,7 +51,7 @@ Friend Class OptionsParamPipeJct
 		End If
 
 		Load_Roughness_Text(CMB_RoughnessType)
-		CMB_RoughnessType.SelectedIndex = CMB_RoughnessType.RENVEVIAListGetIndex(ParameterData.LossType)
+		CMB_RoughnessType.SelectedIndex = CMB_RoughnessType.AFTListGetIndex(ParameterData.LossType)
 
 
 		Load_Length_Units(CMB_DefaultElevationUnits)
@@ -111,7 +111,7 @@ Friend Class OptionsParamPipeJct
 		EnableTextBox(TXT_DefaultElevation, False, True, True)
 
 		CMB_DefaultElevationUnits.Enabled = False
-		If CMB_DefaultElevationUnits.RENVEVIAList IsNot Nothing Then
+		If CMB_DefaultElevationUnits.AFTList IsNot Nothing Then
 			CMB_DefaultElevationUnits.BindStart()
 			CMB_DefaultElevationUnits.BindEnd()
 		End If
@@ -124,7 +124,7 @@ Friend Class OptionsParamPipeJct
 		EnableTextBox(TXT_DefaultElevation, False, True, True)
 
 		CMB_DefaultElevationUnits.Enabled = False
-		If CMB_DefaultElevationUnits.RENVEVIAList IsNot Nothing Then
+		If CMB_DefaultElevationUnits.AFTList IsNot Nothing Then
 			CMB_DefaultElevationUnits.BindStart()
 			CMB_DefaultElevationUnits.BindEnd()
 		End If

@@ -31,8 +31,8 @@ Partial Class OptionsUnitItems
         Me.LBL_UnitFamily = New System.Windows.Forms.Label()
         Me.FRM_UnitDescription = New System.Windows.Forms.GroupBox()
         Me.LBL_UnitDescription = New System.Windows.Forms.Label()
-        Me.LST_UnitsUsed = New CodeBase.RENVEVIACheckedListBox()
-        Me.LST_UnitFamily = New CodeBase.RENVEVIAListBox()
+        Me.LST_UnitsUsed = New CodeBase.AFTCheckedListBox()
+        Me.LST_UnitFamily = New CodeBase.AFTListBox()
         Me.LBL_PreferStar = New System.Windows.Forms.Label()
         Me.BTN_CustomUnits = New System.Windows.Forms.Button()
         Me.PIC_CustomUnits = New System.Windows.Forms.PictureBox()
@@ -247,8 +247,8 @@ Partial Class OptionsUnitItems
         Me.ResumeLayout(False)
 
     End Sub
-    Public WithEvents LST_UnitsUsed As RENVEVIACheckedListBox
-    Public WithEvents LST_UnitFamily As RENVEVIAListBox
+    Public WithEvents LST_UnitsUsed As AFTCheckedListBox
+    Public WithEvents LST_UnitFamily As AFTListBox
     Public WithEvents BTN_ClearAll As System.Windows.Forms.Button
     Public WithEvents BTN_AddAllMetric As System.Windows.Forms.Button
     Public WithEvents BTN_AddAllUS As System.Windows.Forms.Button

@@ -32,7 +32,7 @@ Friend Class OptionsUnitItems
             Call LST_UnitsUsed.BindEnd()
             Exit Sub
         Else
-            FamilyType = LST_UnitFamily.RENVEVIAListSelectedValue
+            FamilyType = LST_UnitFamily.AFTListSelectedValue
         End If
 
         'fill units used list with selected unit type
@@ -64,11 +64,11 @@ Friend Class OptionsUnitItems
         If Len(PreferUnit) = 0 Then Exit Sub
 
         With LST_UnitsUsed
-            For i = 0 To .RENVEVIAList.Count - 1
+            For i = 0 To .AFTList.Count - 1
                 ' The star is appended to the list entry's Name, so a second pass without a refill
                 ' would no longer match; always call this right after FillAndSelectUnits.
-                If LST_UnitsUsed.RENVEVIAList(i).Name = PreferUnit Then
-                    LST_UnitsUsed.RENVEVIAList(i).Name = LST_UnitsUsed.RENVEVIAList(i).Name & " (*)"
+                If LST_UnitsUsed.AFTList(i).Name = PreferUnit Then
+                    LST_UnitsUsed.AFTList(i).Name = LST_UnitsUsed.AFTList(i).Name & " (*)"
                     ' The selection is cleared after starring, so no unit stays selected and the
                     ' description goes blank.
                     .SelectedIndex = -1
@@ -98,7 +98,7 @@ Friend Class OptionsUnitItems
         Else
             'see if any unit fam is selected
             If LST_UnitFamily.SelectedIndex >= 0 Then
-                UnitType = LST_UnitFamily.RENVEVIAListSelectedValue
+                UnitType = LST_UnitFamily.AFTListSelectedValue
             Else
                 UnitType = -1
                 'disable everything
@@ -108,7 +108,7 @@ Friend Class OptionsUnitItems
             'get unit index
             If UnitType >= 0 Then
                 If LST_UnitsUsed.SelectedIndex >= 0 Then
-                    UnitIndex = LST_UnitsUsed.RENVEVIAListSelectedValue
+                    UnitIndex = LST_UnitsUsed.AFTListSelectedValue
                 Else
                     UnitIndex = -1
                     'disable everything
@@ -140,11 +140,11 @@ Friend Class OptionsUnitItems
 
         'get the selected unit family from the list
         If LST_UnitFamily.SelectedIndex = -1 Then Exit Sub
-        FamilyType = LST_UnitFamily.RENVEVIAListSelectedValue
+        FamilyType = LST_UnitFamily.AFTListSelectedValue
 
         'get selected unit index from the checked box list
         If LST_UnitsUsed.SelectedIndex >= 0 And LST_UnitsUsed.Visible = True Then
-            UnitIndex = LST_UnitsUsed.RENVEVIAListSelectedValue
+            UnitIndex = LST_UnitsUsed.AFTListSelectedValue
             'see if this type is being turned on or off
             With LST_UnitsUsed
                 If .GetItemChecked(.SelectedIndex) Then
@@ -166,7 +166,7 @@ Friend Class OptionsUnitItems
 
         'get unit family
         If LST_UnitFamily.SelectedIndex < 0 Then Exit Sub
-        FamilyType = LST_UnitFamily.RENVEVIAListSelectedValue
+        FamilyType = LST_UnitFamily.AFTListSelectedValue
 
         ' LoadFlag makes the units handler and UpdateUnitDescription return at once, so refilling
         ' the list does not enable or disable units from a stale selection.
@@ -191,7 +191,7 @@ Friend Class OptionsUnitItems
 
         'get unit family
         If LST_UnitFamily.SelectedIndex < 0 Then Exit Sub
-        FamilyType = LST_UnitFamily.RENVEVIAListSelectedValue
+        FamilyType = LST_UnitFamily.AFTListSelectedValue
 
         LoadFlag = True
 
@@ -214,7 +214,7 @@ Friend Class OptionsUnitItems
 
         'get unit family
         If LST_UnitFamily.SelectedIndex < 0 Then Exit Sub
-        FamilyType = LST_UnitFamily.RENVEVIAListSelectedValue
+        FamilyType = LST_UnitFamily.AFTListSelectedValue
 
         LoadFlag = True
 
@@ -251,23 +251,23 @@ Friend Class OptionsUnitItems
 
         'get selected family
         If LST_UnitFamily.SelectedIndex = -1 Then
-            MsgBox("No unit type/family selected.", MsgBoxStyle.Exclamation, RENVEVIAAppName)
+            MsgBox("No unit type/family selected.", MsgBoxStyle.Exclamation, AFTAppName)
             Exit Sub
         Else
-            FamType = LST_UnitFamily.RENVEVIAListSelectedValue
+            FamType = LST_UnitFamily.AFTListSelectedValue
         End If
 
         'get selected unit
         If CreateNewCustom = False Then 'selected must be edited
             If LST_UnitsUsed.SelectedIndex = -1 Then
-                MsgBox("No unit selected.", MsgBoxStyle.Exclamation, RENVEVIAAppName)
+                MsgBox("No unit selected.", MsgBoxStyle.Exclamation, AFTAppName)
                 Exit Sub
             Else
-                UnitType = LST_UnitsUsed.RENVEVIAListSelectedValue
+                UnitType = LST_UnitsUsed.AFTListSelectedValue
             End If
             'check to see that selected unit is editable
             If UnitFamily(FamType).UnitType(UnitType).Source <> UNITS.eSource.vbRENVEVIASourceCustom Then
-                MsgBox("Cannot edit an internal, read-only unit.", MsgBoxStyle.Exclamation, RENVEVIAAppName)
+                MsgBox("Cannot edit an internal, read-only unit.", MsgBoxStyle.Exclamation, AFTAppName)
                 Exit Sub
             End If
         Else
@@ -304,23 +304,23 @@ Friend Class OptionsUnitItems
 
         'get selected family
         If LST_UnitFamily.SelectedIndex = -1 Then
-            MsgBox("No unit type/family selected.", MsgBoxStyle.Exclamation, RENVEVIAAppName)
+            MsgBox("No unit type/family selected.", MsgBoxStyle.Exclamation, AFTAppName)
             Exit Sub
         Else
-            FamType = LST_UnitFamily.RENVEVIAListSelectedValue
+            FamType = LST_UnitFamily.AFTListSelectedValue
         End If
 
         'get selected unit
         If LST_UnitsUsed.SelectedIndex = -1 Then
-            MsgBox("No unit selected.", MsgBoxStyle.Exclamation, RENVEVIAAppName)
+            MsgBox("No unit selected.", MsgBoxStyle.Exclamation, AFTAppName)
             Exit Sub
         Else
-            UnitType = LST_UnitsUsed.RENVEVIAListSelectedValue
+            UnitType = LST_UnitsUsed.AFTListSelectedValue
         End If
 
         'check to see that selected unit is editable
         If UnitFamily(FamType).UnitType(UnitType).Source <> UNITS.eSource.vbRENVEVIASourceCustom Then
-            MsgBox("Cannot delete an internal, read-only unit.", MsgBoxStyle.Exclamation, RENVEVIAAppName)
+            MsgBox("Cannot delete an internal, read-only unit.", MsgBoxStyle.Exclamation, AFTAppName)
             Exit Sub
         End If
 
@@ -328,7 +328,7 @@ Friend Class OptionsUnitItems
         ' confirm.
         msg = "If you delete this custom unit from the model and it is used in this or other scenarios, error messages will be generated and the results may not be correct."
         msg = msg & " Do you want to delete '" & UnitFamily(FamType).UnitType(UnitType).Name & "'?"
-        answer = MsgBox(msg, MsgBoxStyle.Question + MsgBoxStyle.YesNo, RENVEVIAAppName)
+        answer = MsgBox(msg, MsgBoxStyle.Question + MsgBoxStyle.YesNo, AFTAppName)
         If answer = vbNo Then Exit Sub
 
         With UnitFamily(FamType)

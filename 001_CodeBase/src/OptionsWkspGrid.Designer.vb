@@ -32,7 +32,7 @@ Partial Class OptionsWkspGrid
         Me.OPT_Grid_Coarse = New System.Windows.Forms.RadioButton
         Me.OPT_Grid_Fine = New System.Windows.Forms.RadioButton
         Me.FRM_ShowGrid = New System.Windows.Forms.GroupBox
-        Me.CMB_GridStyle = New RENVEVIAComboBox
+        Me.CMB_GridStyle = New AFTComboBox
         Me.LBL_Sample_GridLine = New System.Windows.Forms.Label
         Me.LBL_GridStyle = New System.Windows.Forms.Label
         Me.CHK_UseGrid = New System.Windows.Forms.CheckBox
@@ -260,7 +260,7 @@ Partial Class OptionsWkspGrid
     Public WithEvents OPT_Grid_Coarse As System.Windows.Forms.RadioButton
     Public WithEvents OPT_Grid_Fine As System.Windows.Forms.RadioButton
     Public WithEvents FRM_ShowGrid As System.Windows.Forms.GroupBox
-    Public WithEvents CMB_GridStyle As RENVEVIAComboBox
+    Public WithEvents CMB_GridStyle As AFTComboBox
     Public WithEvents LBL_Sample_GridLine As System.Windows.Forms.Label
     Public WithEvents CHK_ShowGrid As System.Windows.Forms.CheckBox
     Public WithEvents LBL_GridStyle As System.Windows.Forms.Label

@@ -15,11 +15,11 @@ Public Class OptionsWkspGrid
         End If
         With CMB_GridStyle
             .BindStart()
-            .RENVEVIAListAdd("Solid", 0)
-            .RENVEVIAListAdd("Dash", 1)
-            .RENVEVIAListAdd("Dot", 2)
-            .RENVEVIAListAdd("Dash-Dot", 3)
-            .RENVEVIAListAdd("Dash-Dot-Dot", 4)
+            .AFTListAdd("Solid", 0)
+            .AFTListAdd("Dash", 1)
+            .AFTListAdd("Dot", 2)
+            .AFTListAdd("Dash-Dot", 3)
+            .AFTListAdd("Dash-Dot-Dot", 4)
             .BindEnd()
         End With
         LoadWorkspaceGridOptions(False)
@@ -86,10 +86,10 @@ Public Class OptionsWkspGrid
             'LOAD 'SHOW GRID' OPTIONS
             If (WorkspacePref.ShowGrid) Then
                 CHK_ShowGrid.CheckState = CheckState.Checked
-                CMB_GridStyle.SelectedIndex = CMB_GridStyle.RENVEVIAListGetIndex(WorkspacePref.GridLineStyle)
+                CMB_GridStyle.SelectedIndex = CMB_GridStyle.AFTListGetIndex(WorkspacePref.GridLineStyle)
             Else
                 ' With the grid hidden, the style list shows Solid (value 0).
-                CMB_GridStyle.SelectedIndex = CMB_GridStyle.RENVEVIAListGetIndex(0)
+                CMB_GridStyle.SelectedIndex = CMB_GridStyle.AFTListGetIndex(0)
                 CHK_ShowGrid.CheckState = CheckState.Unchecked
             End If
 

@@ -23,8 +23,8 @@ Partial Class OptionsWkspLabels
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.FRA_AutoInc = New System.Windows.Forms.GroupBox
-        Me.CMB_JctAutoInc = New CodeBase.RENVEVIAComboBox
-        Me.CMB_PipeAutoInc = New CodeBase.RENVEVIAComboBox
+        Me.CMB_JctAutoInc = New CodeBase.AFTComboBox
+        Me.CMB_PipeAutoInc = New CodeBase.AFTComboBox
         Me.Label2 = New System.Windows.Forms.Label
         Me.lblPipeAutoInc = New System.Windows.Forms.Label
         Me.FRM_ShowNameNum = New System.Windows.Forms.GroupBox
@@ -227,8 +227,8 @@ Partial Class OptionsWkspLabels
 
     End Sub
     Public WithEvents FRA_AutoInc As System.Windows.Forms.GroupBox
-    Public WithEvents CMB_JctAutoInc As CodeBase.RENVEVIAComboBox
-    Public WithEvents CMB_PipeAutoInc As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_JctAutoInc As CodeBase.AFTComboBox
+    Public WithEvents CMB_PipeAutoInc As CodeBase.AFTComboBox
     Public WithEvents Label2 As System.Windows.Forms.Label
     Public WithEvents lblPipeAutoInc As System.Windows.Forms.Label
     Public WithEvents FRM_ShowNameNum As System.Windows.Forms.GroupBox

@@ -14,12 +14,12 @@ Friend Class OptionsWkspLabels
         ' Both lists get 1 to 10, then 20 to 100 in tens, so 19 entries each; a stored step such
         ' as 15 has no matching entry.
         For index As Integer = 1 To 10
-            CMB_PipeAutoInc.RENVEVIAListAdd(ToSTR(index), index)
-            CMB_JctAutoInc.RENVEVIAListAdd(ToSTR(index), index)
+            CMB_PipeAutoInc.AFTListAdd(ToSTR(index), index)
+            CMB_JctAutoInc.AFTListAdd(ToSTR(index), index)
         Next
         For index As Integer = 20 To 100 Step 10
-            CMB_PipeAutoInc.RENVEVIAListAdd(ToSTR(index), index)
-            CMB_JctAutoInc.RENVEVIAListAdd(ToSTR(index), index)
+            CMB_PipeAutoInc.AFTListAdd(ToSTR(index), index)
+            CMB_JctAutoInc.AFTListAdd(ToSTR(index), index)
         Next
         CMB_PipeAutoInc.BindEnd()
         CMB_JctAutoInc.BindEnd()

@@ -23,7 +23,7 @@ Partial Class OptionsWkspPipes
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.FRM_PipeThickness = New System.Windows.Forms.GroupBox
-        Me.CMB_Units = New CodeBase.RENVEVIAComboBox
+        Me.CMB_Units = New CodeBase.AFTComboBox
         Me.TXT_MaxThick = New System.Windows.Forms.TextBox
         Me.TXT_MinThick = New System.Windows.Forms.TextBox
         Me.TXT_MaxDia = New System.Windows.Forms.TextBox
@@ -31,7 +31,7 @@ Partial Class OptionsWkspPipes
         Me.OPT_PipeThickness_VaryUserSpecify = New System.Windows.Forms.RadioButton
         Me.OPT_PipeThickness_VaryWithDia = New System.Windows.Forms.RadioButton
         Me.OPT_PipeThickness_AllSame = New System.Windows.Forms.RadioButton
-        Me.CMB_PipeThickness = New CodeBase.RENVEVIAComboBox
+        Me.CMB_PipeThickness = New CodeBase.AFTComboBox
         Me.LBL_Thickness = New System.Windows.Forms.Label
         Me.LBL_Diameter = New System.Windows.Forms.Label
         Me.LBL_Max = New System.Windows.Forms.Label
@@ -39,12 +39,12 @@ Partial Class OptionsWkspPipes
         Me.LBL_PipeThickness = New System.Windows.Forms.Label
         Me.LBL_Sample_PipeLine = New System.Windows.Forms.Label
         Me.FRM_ClosedPipe = New System.Windows.Forms.GroupBox
-        Me.CMB_ClosedStyle = New CodeBase.RENVEVIAComboBox
+        Me.CMB_ClosedStyle = New CodeBase.AFTComboBox
         Me.Label1 = New System.Windows.Forms.Label
         Me.LBL_Sample_ClosedLine = New System.Windows.Forms.Label
         Me.FRM_PipeArrow = New System.Windows.Forms.GroupBox
         Me.LBL_PctOfThick = New System.Windows.Forms.Label
-        Me.CMB_PipeArrow = New CodeBase.RENVEVIAComboBox
+        Me.CMB_PipeArrow = New CodeBase.AFTComboBox
         Me.OPT_PipeArrow_OnPipe = New System.Windows.Forms.RadioButton
         Me.OPT_PipeArrow_None = New System.Windows.Forms.RadioButton
         Me.FRM_PipeAdjust = New System.Windows.Forms.GroupBox
@@ -446,7 +446,7 @@ Partial Class OptionsWkspPipes
 
     End Sub
     Public WithEvents FRM_PipeThickness As System.Windows.Forms.GroupBox
-    Public WithEvents CMB_Units As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_Units As CodeBase.AFTComboBox
     Public WithEvents TXT_MaxThick As System.Windows.Forms.TextBox
     Public WithEvents TXT_MinThick As System.Windows.Forms.TextBox
     Public WithEvents TXT_MaxDia As System.Windows.Forms.TextBox
@@ -454,7 +454,7 @@ Partial Class OptionsWkspPipes
     Public WithEvents OPT_PipeThickness_VaryUserSpecify As System.Windows.Forms.RadioButton
     Public WithEvents OPT_PipeThickness_VaryWithDia As System.Windows.Forms.RadioButton
     Public WithEvents OPT_PipeThickness_AllSame As System.Windows.Forms.RadioButton
-    Public WithEvents CMB_PipeThickness As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_PipeThickness As CodeBase.AFTComboBox
     Public WithEvents LBL_Thickness As System.Windows.Forms.Label
     Public WithEvents LBL_Diameter As System.Windows.Forms.Label
     Public WithEvents LBL_Max As System.Windows.Forms.Label
@@ -462,11 +462,11 @@ Partial Class OptionsWkspPipes
     Public WithEvents LBL_PipeThickness As System.Windows.Forms.Label
     Public WithEvents LBL_Sample_PipeLine As System.Windows.Forms.Label
     Public WithEvents FRM_ClosedPipe As System.Windows.Forms.GroupBox
-    Public WithEvents CMB_ClosedStyle As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_ClosedStyle As CodeBase.AFTComboBox
     Public WithEvents Label1 As System.Windows.Forms.Label
     Public WithEvents LBL_Sample_ClosedLine As System.Windows.Forms.Label
     Public WithEvents FRM_PipeArrow As System.Windows.Forms.GroupBox
-    Public WithEvents CMB_PipeArrow As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_PipeArrow As CodeBase.AFTComboBox
     Public WithEvents OPT_PipeArrow_OnPipe As System.Windows.Forms.RadioButton
     Public WithEvents OPT_PipeArrow_None As System.Windows.Forms.RadioButton
     Public WithEvents FRM_PipeAdjust As System.Windows.Forms.GroupBox

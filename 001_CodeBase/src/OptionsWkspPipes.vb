@@ -15,7 +15,7 @@ Friend Class OptionsWkspPipes
             ' Items 0..9 hold thicknesses 1..10, so the stored thickness minus 1 is used as the
             ' list index.
             For i = 1 To 10
-                .RENVEVIAListAdd(ToSTR(i), i)
+                .AFTListAdd(ToSTR(i), i)
             Next i
             .BindEnd()
         End With
@@ -63,11 +63,11 @@ Friend Class OptionsWkspPipes
             ' ClosedPipeStyle is used directly as the index, so this order must match the stored
             ' codes 0 to 4.
             .BindStart()
-            .RENVEVIAListAdd("Solid", 0)
-            .RENVEVIAListAdd("Dash", 1)
-            .RENVEVIAListAdd("Dot", 2)
-            .RENVEVIAListAdd("Dash-Dot", 3)
-            .RENVEVIAListAdd("Dash-Dot-Dot", 4)
+            .AFTListAdd("Solid", 0)
+            .AFTListAdd("Dash", 1)
+            .AFTListAdd("Dot", 2)
+            .AFTListAdd("Dash-Dot", 3)
+            .AFTListAdd("Dash-Dot-Dot", 4)
             .BindEnd()
         End With
 
@@ -77,25 +77,25 @@ Friend Class OptionsWkspPipes
         '... load combobox for arrow size options
         With CMB_PipeArrow
             .BindStart()
-            .RENVEVIAListAdd("100%", 100)
-            .RENVEVIAListAdd("125%", 125)
-            .RENVEVIAListAdd("150%", 150)
-            .RENVEVIAListAdd("175%", 175)
-            .RENVEVIAListAdd("200%", 200)
-            .RENVEVIAListAdd("300%", 300)
-            .RENVEVIAListAdd("400%", 400)
-            .RENVEVIAListAdd("500%", 500)
+            .AFTListAdd("100%", 100)
+            .AFTListAdd("125%", 125)
+            .AFTListAdd("150%", 150)
+            .AFTListAdd("175%", 175)
+            .AFTListAdd("200%", 200)
+            .AFTListAdd("300%", 300)
+            .AFTListAdd("400%", 400)
+            .AFTListAdd("500%", 500)
             .BindEnd()
         End With
 
         '... load workspace values
         If WorkspacePref.ArrowsOnPipes < 1 Then
             OPT_PipeArrow_None.Checked = True
-            CMB_PipeArrow.RENVEVIAListSetSelectedItem(150, True)
+            CMB_PipeArrow.AFTListSetSelectedItem(150, True)
         Else
             OPT_PipeArrow_OnPipe.Checked = True
-            CMB_PipeArrow.RENVEVIAListSetSelectedItem(WorkspacePref.ArrowsOnPipes, True)
-            If CMB_PipeArrow.SelectedIndex < 0 Then CMB_PipeArrow.RENVEVIAListSetSelectedItem(150, True) 'if arrow isn't in list then default to 150%
+            CMB_PipeArrow.AFTListSetSelectedItem(WorkspacePref.ArrowsOnPipes, True)
+            If CMB_PipeArrow.SelectedIndex < 0 Then CMB_PipeArrow.AFTListSetSelectedItem(150, True) 'if arrow isn't in list then default to 150%
         End If
 
         '... automatically adjust pipes

@@ -13,7 +13,7 @@ Partial Class OrificeForm
         Me.TIM_ButtonFlash = New System.Windows.Forms.Timer(Me.components)
         Me.FRM_Elevation = New System.Windows.Forms.GroupBox()
         Me.TXT_Elevation = New System.Windows.Forms.TextBox()
-        Me.CMB_ElevationUnits = New CodeBase.RENVEVIAComboBox()
+        Me.CMB_ElevationUnits = New CodeBase.AFTComboBox()
         Me.TXT_ElevationOut = New System.Windows.Forms.TextBox()
         Me.CHK_ElevationSame = New System.Windows.Forms.CheckBox()
         Me.LBL_ElevationIn = New System.Windows.Forms.Label()
@@ -23,31 +23,31 @@ Partial Class OrificeForm
         Me.LBL_ConnectedPipe_Upstream = New System.Windows.Forms.Label()
         Me.LBL_DownstreamPipe = New System.Windows.Forms.Label()
         Me.LBL_UpstreamPipe = New System.Windows.Forms.Label()
-        Me.CMB_SameAs = New CodeBase.RENVEVIAComboBox()
+        Me.CMB_SameAs = New CodeBase.AFTComboBox()
         Me.BTN_Jump = New System.Windows.Forms.Button()
-        Me.CMB_Name = New CodeBase.RENVEVIAComboBox()
+        Me.CMB_Name = New CodeBase.AFTComboBox()
         Me.BTN_OK = New System.Windows.Forms.Button()
         Me.BTN_Cancel = New System.Windows.Forms.Button()
         Me.BTN_Help = New System.Windows.Forms.Button()
         Me.TXT_JctNumber = New System.Windows.Forms.TextBox()
-        Me.CMB_CustomList = New CodeBase.RENVEVIAComboBox()
+        Me.CMB_CustomList = New CodeBase.AFTComboBox()
         Me.TAB_Specs = New C1.Win.C1Command.C1DockingTab()
         Me.TAB_LossModel = New C1.Win.C1Command.C1DockingTabPage()
         Me._FRM_TabFolder_0 = New System.Windows.Forms.Panel()
         Me.TXT_BaseArea = New System.Windows.Forms.TextBox()
         Me.FRM_RestrictedArea = New System.Windows.Forms.GroupBox()
         Me.TXT_RestrictedArea = New System.Windows.Forms.TextBox()
-        Me.CMB_RestrictedAreaUnits = New CodeBase.RENVEVIAComboBox()
+        Me.CMB_RestrictedAreaUnits = New CodeBase.AFTComboBox()
         Me.FRM_BaseAreaType = New System.Windows.Forms.GroupBox()
-        Me.CMB_UserBaseAreaUnits = New CodeBase.RENVEVIAComboBox()
+        Me.CMB_UserBaseAreaUnits = New CodeBase.AFTComboBox()
         Me.TXT_UserBaseArea = New System.Windows.Forms.TextBox()
-        Me.CMB_BaseAreaType = New CodeBase.RENVEVIAComboBox()
+        Me.CMB_BaseAreaType = New CodeBase.AFTComboBox()
         Me.CHK_ExitOrifice = New System.Windows.Forms.CheckBox()
         Me.FRM_OrificeDimensions = New System.Windows.Forms.GroupBox()
         Me.OPT_FlowAreaType_Diameter = New System.Windows.Forms.RadioButton()
         Me.OPT_FlowAreaType_Area = New System.Windows.Forms.RadioButton()
         Me.TXT_FlowArea = New System.Windows.Forms.TextBox()
-        Me.CMB_FlowAreaUnits = New CodeBase.RENVEVIAComboBox()
+        Me.CMB_FlowAreaUnits = New CodeBase.AFTComboBox()
         Me.TXT_R_D = New System.Windows.Forms.TextBox()
         Me.LBL_AreaRatioDownstream = New System.Windows.Forms.Label()
         Me.LBL_AreaRatioUpstream = New System.Windows.Forms.Label()
@@ -72,7 +72,7 @@ Partial Class OrificeForm
         Me.LBL_OptionalColor = New System.Windows.Forms.Label()
         Me.GRD_LossMultiplier = New C1.Win.C1FlexGrid.Classic.C1FlexGridClassic()
         Me.PIC_ButtonImage = New System.Windows.Forms.PictureBox()
-        Me.CMB_MultiplierDiameterUnits = New CodeBase.RENVEVIAComboBox()
+        Me.CMB_MultiplierDiameterUnits = New CodeBase.AFTComboBox()
         Me.TXT_Check = New System.Windows.Forms.TextBox()
         Me.BTN_ScaleMultiplier = New System.Windows.Forms.Button()
         Me.BTN_GetNominalID = New System.Windows.Forms.Button()
@@ -88,9 +88,9 @@ Partial Class OrificeForm
         Me.LBL_Loss = New System.Windows.Forms.Label()
         Me.FRM_ExitOrifice = New System.Windows.Forms.GroupBox()
         Me.TXT_BackPressure = New System.Windows.Forms.TextBox()
-        Me.CMB_BackPressureUnits = New CodeBase.RENVEVIAComboBox()
+        Me.CMB_BackPressureUnits = New CodeBase.AFTComboBox()
         Me.OPT_BackPressureType_Pressure = New System.Windows.Forms.RadioButton()
-        Me.CMB_BackTemperatureUnits = New CodeBase.RENVEVIAComboBox()
+        Me.CMB_BackTemperatureUnits = New CodeBase.AFTComboBox()
         Me.TXT_BackTemperature = New System.Windows.Forms.TextBox()
         Me.LBL_BackPressure = New System.Windows.Forms.Label()
         Me.LBL_BackTemperature = New System.Windows.Forms.Label()
@@ -102,10 +102,10 @@ Partial Class OrificeForm
         Me.CHK_DisplayNumber = New System.Windows.Forms.CheckBox()
         Me.FRM_InitialPressure = New System.Windows.Forms.GroupBox()
         Me.TXT_InitialPressure = New System.Windows.Forms.TextBox()
-        Me.CMB_InitialPressureUnits = New CodeBase.RENVEVIAComboBox()
+        Me.CMB_InitialPressureUnits = New CodeBase.AFTComboBox()
         Me.OPT_InitialPressure_Pressure = New System.Windows.Forms.RadioButton()
         Me.OPT_InitialPressure_Head = New System.Windows.Forms.RadioButton()
-        Me.CMB_InitialTemperatureUnits = New CodeBase.RENVEVIAComboBox()
+        Me.CMB_InitialTemperatureUnits = New CodeBase.AFTComboBox()
         Me.TXT_InitialTemperature = New System.Windows.Forms.TextBox()
         Me.LBL_InitialPressure = New System.Windows.Forms.Label()
         Me.LBL_InitialTemperature = New System.Windows.Forms.Label()
@@ -114,7 +114,7 @@ Partial Class OrificeForm
         Me.LBL_DesignFactorJct = New System.Windows.Forms.Label()
         Me.FRM_Icon = New System.Windows.Forms.GroupBox()
         Me.CHK_DefaultIconSize = New System.Windows.Forms.CheckBox()
-        Me.CMB_IconSize = New CodeBase.RENVEVIAComboBox()
+        Me.CMB_IconSize = New CodeBase.AFTComboBox()
         Me.BTN_ChangeIcon = New System.Windows.Forms.Button()
         Me.LBL_IconSize = New System.Windows.Forms.Label()
         Me.IMG_Icon = New System.Windows.Forms.PictureBox()
@@ -125,7 +125,7 @@ Partial Class OrificeForm
         Me.BTN_DAAll = New System.Windows.Forms.Button()
         Me.BTN_DANone = New System.Windows.Forms.Button()
         Me.BTN_DAManager = New System.Windows.Forms.Button()
-        Me.LST_DesignAlerts = New CodeBase.RENVEVIACheckedListBox()
+        Me.LST_DesignAlerts = New CodeBase.AFTCheckedListBox()
         Me.TAB_Sizing = New C1.Win.C1Command.C1DockingTabPage()
         Me._FRM_TabFolder_2 = New System.Windows.Forms.Panel()
         Me.BTN_Constraints = New System.Windows.Forms.Button()
@@ -133,9 +133,9 @@ Partial Class OrificeForm
         Me.BTN_SelectConstraint_None = New System.Windows.Forms.Button()
         Me.BTN_SelectConstraint_All = New System.Windows.Forms.Button()
         Me.BTN_SelectConstraint_Invert = New System.Windows.Forms.Button()
-        Me.LST_Constraints = New CodeBase.RENVEVIACheckedListBox()
+        Me.LST_Constraints = New CodeBase.AFTCheckedListBox()
         Me.BTN_SetJctCost = New System.Windows.Forms.Button()
-        Me.LST_CostsInfo = New CodeBase.RENVEVIAListBox()
+        Me.LST_CostsInfo = New CodeBase.AFTListBox()
         Me.FRM_Sizing = New System.Windows.Forms.GroupBox()
         Me.OPT_IncludeCost_All = New System.Windows.Forms.RadioButton()
         Me.OPT_IncludeCost_CostReportOnly = New System.Windows.Forms.RadioButton()
@@ -148,7 +148,7 @@ Partial Class OrificeForm
         Me.TXT_Notes = New System.Windows.Forms.TextBox()
         Me.TAB_Status = New C1.Win.C1Command.C1DockingTabPage()
         Me._FRM_TabFolder_4 = New System.Windows.Forms.Panel()
-        Me.LST_Undefined = New CodeBase.RENVEVIAListBox()
+        Me.LST_Undefined = New CodeBase.AFTListBox()
         Me.LBL_Undefined = New System.Windows.Forms.Label()
         Me.LBL_ReadOnly = New System.Windows.Forms.Label()
         Me.LBL_JctNumber = New System.Windows.Forms.Label()
@@ -2315,7 +2315,7 @@ Partial Class OrificeForm
     Public ToolTip1 As System.Windows.Forms.ToolTip
     Public WithEvents FRM_Elevation As System.Windows.Forms.GroupBox
     Public WithEvents TXT_Elevation As System.Windows.Forms.TextBox
-    Public WithEvents CMB_ElevationUnits As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_ElevationUnits As CodeBase.AFTComboBox
     Public WithEvents TXT_ElevationOut As System.Windows.Forms.TextBox
     Public WithEvents CHK_ElevationSame As System.Windows.Forms.CheckBox
     Public WithEvents LBL_ElevationIn As System.Windows.Forms.Label
@@ -2325,28 +2325,28 @@ Partial Class OrificeForm
     Public WithEvents LBL_ConnectedPipe_Upstream As System.Windows.Forms.Label
     Public WithEvents LBL_DownstreamPipe As System.Windows.Forms.Label
     Public WithEvents LBL_UpstreamPipe As System.Windows.Forms.Label
-    Public WithEvents CMB_SameAs As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_SameAs As CodeBase.AFTComboBox
     Public WithEvents BTN_Jump As System.Windows.Forms.Button
-    Public WithEvents CMB_Name As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_Name As CodeBase.AFTComboBox
     Public WithEvents BTN_OK As System.Windows.Forms.Button
     Public WithEvents BTN_Cancel As System.Windows.Forms.Button
     Public WithEvents BTN_Help As System.Windows.Forms.Button
     Public WithEvents TXT_JctNumber As System.Windows.Forms.TextBox
-    Public WithEvents CMB_CustomList As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_CustomList As CodeBase.AFTComboBox
     Public WithEvents TXT_BaseArea As System.Windows.Forms.TextBox
     Public WithEvents FRM_RestrictedArea As System.Windows.Forms.GroupBox
     Public WithEvents TXT_RestrictedArea As System.Windows.Forms.TextBox
-    Public WithEvents CMB_RestrictedAreaUnits As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_RestrictedAreaUnits As CodeBase.AFTComboBox
     Public WithEvents FRM_BaseAreaType As System.Windows.Forms.GroupBox
-    Public WithEvents CMB_UserBaseAreaUnits As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_UserBaseAreaUnits As CodeBase.AFTComboBox
     Public WithEvents TXT_UserBaseArea As System.Windows.Forms.TextBox
-    Public WithEvents CMB_BaseAreaType As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_BaseAreaType As CodeBase.AFTComboBox
     Public WithEvents CHK_ExitOrifice As System.Windows.Forms.CheckBox
     Public WithEvents FRM_OrificeDimensions As System.Windows.Forms.GroupBox
     Public WithEvents OPT_FlowAreaType_Diameter As System.Windows.Forms.RadioButton
     Public WithEvents OPT_FlowAreaType_Area As System.Windows.Forms.RadioButton
     Public WithEvents TXT_FlowArea As System.Windows.Forms.TextBox
-    Public WithEvents CMB_FlowAreaUnits As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_FlowAreaUnits As CodeBase.AFTComboBox
     Public WithEvents TXT_R_D As System.Windows.Forms.TextBox
     Public WithEvents LBL_AreaRatioDownstream As System.Windows.Forms.Label
     Public WithEvents LBL_AreaRatioUpstream As System.Windows.Forms.Label
@@ -2378,7 +2378,7 @@ Partial Class OrificeForm
     Public WithEvents BTN_DAAll As System.Windows.Forms.Button
     Public WithEvents BTN_DANone As System.Windows.Forms.Button
     Public WithEvents BTN_DAManager As System.Windows.Forms.Button
-    Public WithEvents LST_DesignAlerts As CodeBase.RENVEVIACheckedListBox
+    Public WithEvents LST_DesignAlerts As CodeBase.AFTCheckedListBox
     Private WithEvents mEditGrid As System.Windows.Forms.ContextMenuStrip
     Private WithEvents mPaste As System.Windows.Forms.ToolStripMenuItem
     Private WithEvents mClear As System.Windows.Forms.ToolStripMenuItem

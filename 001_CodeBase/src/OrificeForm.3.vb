@@ -4,7 +4,7 @@ Option Explicit On
 Imports VB = Microsoft.VisualBasic
 Imports System.collections.generic
 Imports C1.Win.C1FlexGrid
-Imports RENVEVIAListBoxItem = CodeBase.RENVEVIAListItem
+Imports RENVEVIAListBoxItem = CodeBase.AFTListItem
 
 Partial Friend Class OrificeForm
     Inherits System.Windows.Forms.Form
@@ -15,13 +15,13 @@ Partial Friend Class OrificeForm
 
 #Region "Windows Form Designer generated code "
 
-    Public ReadOnly Property cCMB_CustomList() As CodeBase.RENVEVIAComboBox Implements iCommonJunctionForm.cCMB_CustomList
+    Public ReadOnly Property cCMB_CustomList() As CodeBase.AFTComboBox Implements iCommonJunctionForm.cCMB_CustomList
         Get
             cCMB_CustomList = CMB_CustomList
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_Name() As CodeBase.RENVEVIAComboBox Implements iCommonJunctionForm.cCMB_Name
+    Public ReadOnly Property cCMB_Name() As CodeBase.AFTComboBox Implements iCommonJunctionForm.cCMB_Name
         Get
             cCMB_Name = CMB_Name
         End Get
@@ -84,25 +84,25 @@ Partial Friend Class OrificeForm
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_ElevationUnits() As CodeBase.RENVEVIAComboBox Implements iCommonJunctionForm.cCMB_ElevationUnits
+    Public ReadOnly Property cCMB_ElevationUnits() As CodeBase.AFTComboBox Implements iCommonJunctionForm.cCMB_ElevationUnits
         Get
             cCMB_ElevationUnits = CMB_ElevationUnits
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_IconSize() As RENVEVIAComboBox Implements iCommonJunctionForm.cCMB_IconSize
+    Public ReadOnly Property cCMB_IconSize() As AFTComboBox Implements iCommonJunctionForm.cCMB_IconSize
         Get
             cCMB_IconSize = CMB_IconSize
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_InitialPressureUnits() As CodeBase.RENVEVIAComboBox Implements iCommonJunctionForm.cCMB_InitialPressureUnits
+    Public ReadOnly Property cCMB_InitialPressureUnits() As CodeBase.AFTComboBox Implements iCommonJunctionForm.cCMB_InitialPressureUnits
         Get
             cCMB_InitialPressureUnits = CMB_InitialPressureUnits
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_InitialTemperatureUnits() As CodeBase.RENVEVIAComboBox Implements iCommonJunctionForm.cCMB_InitialTemperatureUnits
+    Public ReadOnly Property cCMB_InitialTemperatureUnits() As CodeBase.AFTComboBox Implements iCommonJunctionForm.cCMB_InitialTemperatureUnits
         Get
             cCMB_InitialTemperatureUnits = CMB_InitialTemperatureUnits
         End Get
@@ -232,7 +232,7 @@ Partial Friend Class OrificeForm
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_BaseAreaType() As CodeBase.RENVEVIAComboBox Implements iCommonJunctionForm.cCMB_BaseAreaType
+    Public ReadOnly Property cCMB_BaseAreaType() As CodeBase.AFTComboBox Implements iCommonJunctionForm.cCMB_BaseAreaType
         Get
             cCMB_BaseAreaType = CMB_BaseAreaType
         End Get
@@ -244,7 +244,7 @@ Partial Friend Class OrificeForm
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_UserBaseAreaUnits() As CodeBase.RENVEVIAComboBox Implements iCommonJunctionForm.cCMB_UserBaseAreaUnits
+    Public ReadOnly Property cCMB_UserBaseAreaUnits() As CodeBase.AFTComboBox Implements iCommonJunctionForm.cCMB_UserBaseAreaUnits
         Get
             cCMB_UserBaseAreaUnits = CMB_UserBaseAreaUnits
         End Get
@@ -347,11 +347,11 @@ Partial Friend Class OrificeForm
         End Get
     End Property
 
-    Public Property cCMB_MultiplierDiameterUnits() As CodeBase.RENVEVIAComboBox Implements iSpecWinOptimization.cCMB_MultiplierDiameterUnits
+    Public Property cCMB_MultiplierDiameterUnits() As CodeBase.AFTComboBox Implements iSpecWinOptimization.cCMB_MultiplierDiameterUnits
         Get
             cCMB_MultiplierDiameterUnits = CMB_MultiplierDiameterUnits
         End Get
-        Set(ByVal Value As CodeBase.RENVEVIAComboBox)
+        Set(ByVal Value As CodeBase.AFTComboBox)
             CMB_MultiplierDiameterUnits = Value
 
         End Set
@@ -458,7 +458,7 @@ Partial Friend Class OrificeForm
         End If
 
         ' A tab stop at 50 splits each cost line into two columns.
-        TabStopResult = SetTabStopsInRENVEVIAListBox(LST_CostsInfo, New Integer() {50})
+        TabStopResult = SetTabStopsInAFTListBox(LST_CostsInfo, New Integer() {50})
 
         SetDefaultGraphStyle(GRA_Curve)
 
@@ -654,20 +654,20 @@ EXIT_HANDLER:
         num_selected = 0
         ' The loop runs over the list as it was before the dialog, so the saved names reflect the
         ' user's last selection.
-        For index = 0 To LST_Constraints.RENVEVIAList.Count - 1
+        For index = 0 To LST_Constraints.AFTList.Count - 1
             If LST_Constraints.GetItemChecked(index) Then
                 num_selected = num_selected + 1
                 ' Preserve keeps the names already stored while the array grows by one element.
                 ReDim Preserve TempSelectedConstraint(num_selected)
-                TempSelectedConstraint(num_selected) = LST_Constraints.RENVEVIAList.Item(index).Name
+                TempSelectedConstraint(num_selected) = LST_Constraints.AFTList.Item(index).Name
             End If
         Next index
 
         Call JctConstraints.LoadConstraintList(LST_Constraints, FormJctObj.JctType)
         ' The select buttons are enabled only when the reloaded list has at least one item.
-        BTN_SelectConstraint_All.Enabled = (LST_Constraints.RENVEVIAList.Count > 0)
-        BTN_SelectConstraint_None.Enabled = (LST_Constraints.RENVEVIAList.Count > 0)
-        BTN_SelectConstraint_Invert.Enabled = (LST_Constraints.RENVEVIAList.Count > 0)
+        BTN_SelectConstraint_All.Enabled = (LST_Constraints.AFTList.Count > 0)
+        BTN_SelectConstraint_None.Enabled = (LST_Constraints.AFTList.Count > 0)
+        BTN_SelectConstraint_Invert.Enabled = (LST_Constraints.AFTList.Count > 0)
 
         ' Only names still present after the reload are checked again. A constraint removed in the
         ' dialog is dropped from the selection.

@@ -179,7 +179,7 @@ Partial Friend Class OrificeForm
         CustomIndex = GetCustomCompIndex(CMB_CustomList.Text)
         If CustomIndex <= 0 Then
             ErrorMessage = "Could not find specified custom junction type in user database."
-            MsgBox(ErrorMessage, MsgBoxStyle.Information, RENVEVIAAppName)
+            MsgBox(ErrorMessage, MsgBoxStyle.Information, AFTAppName)
             ' Resetting the flag here keeps a failed lookup from blocking later selections.
             LoadFlag = False
             Exit Sub
@@ -243,7 +243,7 @@ ShowErrMessage:
             TXT_Loss.Text = ""
             TXT_FlowArea.Text = ""
         End If
-        MsgBox(ErrMessage, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, RENVEVIAAppName)
+        MsgBox(ErrMessage, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, AFTAppName)
         ' CloseFormFlag is read by DataOnCloseOK. Leaving it False there turns the close attempt
         ' into a failure, so the form stays open.
         CloseFormFlag = False
@@ -264,10 +264,10 @@ ShowErrMessage:
         ' Only the first entry named "Parent Junction Data" copies from the parent. It passes tag
         ' 0.
         If (TestString = "Parent Junction Data") And (CMB_SameAs.SelectedIndex = 0) Then
-            OtherJctIndex = CMB_SameAs.RENVEVIAListSelectedValue
+            OtherJctIndex = CMB_SameAs.AFTListSelectedValue
             CopyOtherJct(OtherJctIndex, 0, True)
         Else
-            OtherJctIndex = CMB_SameAs.RENVEVIAListSelectedValue
+            OtherJctIndex = CMB_SameAs.AFTListSelectedValue
             OtherJctTag = JctObj(OtherJctIndex).Number
             ' Copying a junction onto itself is skipped.
             If (OtherJctIndex = CurrentJctIndex) Then Exit Sub 'we have a problem

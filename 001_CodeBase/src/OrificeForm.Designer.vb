@@ -1,7 +1,7 @@
 Partial Class OrificeForm
     Inherits System.Windows.Forms.Form
 
-    Public WithEvents CMB_MultiplierDiameterUnits As RENVEVIA.RENVEVIAComboBox
+    Public WithEvents CMB_MultiplierDiameterUnits As RENVEVIA.AFTComboBox
     Public WithEvents TXT_Check As System.Windows.Forms.TextBox
     Public WithEvents BTN_ScaleMultiplier As System.Windows.Forms.Button
     Public WithEvents BTN_GetNominalID As System.Windows.Forms.Button
@@ -16,10 +16,10 @@ Partial Class OrificeForm
     Public WithEvents TAB_Curve As C1.Win.C1Command.C1DockingTab
 
     Public WithEvents TXT_BackPressure As System.Windows.Forms.TextBox
-    Public WithEvents CMB_BackPressureUnits As RENVEVIA.RENVEVIAComboBox
+    Public WithEvents CMB_BackPressureUnits As RENVEVIA.AFTComboBox
     Public WithEvents OPT_BackPressureType_Head As System.Windows.Forms.RadioButton
     Public WithEvents OPT_BackPressureType_Pressure As System.Windows.Forms.RadioButton
-    Public WithEvents CMB_BackTemperatureUnits As RENVEVIA.RENVEVIAComboBox
+    Public WithEvents CMB_BackTemperatureUnits As RENVEVIA.AFTComboBox
     Public WithEvents TXT_BackTemperature As System.Windows.Forms.TextBox
     Public WithEvents LBL_BackPressure As System.Windows.Forms.Label
     Public WithEvents LBL_BackTemperature As System.Windows.Forms.Label
@@ -31,10 +31,10 @@ Partial Class OrificeForm
     Public WithEvents CHK_DisplayNumber As System.Windows.Forms.CheckBox
     Public WithEvents FRM_Display As System.Windows.Forms.GroupBox
     Public WithEvents TXT_InitialPressure As System.Windows.Forms.TextBox
-    Public WithEvents CMB_InitialPressureUnits As RENVEVIA.RENVEVIAComboBox
+    Public WithEvents CMB_InitialPressureUnits As RENVEVIA.AFTComboBox
     Public WithEvents OPT_InitialPressure_Pressure As System.Windows.Forms.RadioButton
     Public WithEvents OPT_InitialPressure_Head As System.Windows.Forms.RadioButton
-    Public WithEvents CMB_InitialTemperatureUnits As RENVEVIA.RENVEVIAComboBox
+    Public WithEvents CMB_InitialTemperatureUnits As RENVEVIA.AFTComboBox
     Public WithEvents TXT_InitialTemperature As System.Windows.Forms.TextBox
     Public WithEvents LBL_InitialPressure As System.Windows.Forms.Label
     Public WithEvents LBL_InitialTemperature As System.Windows.Forms.Label
@@ -43,7 +43,7 @@ Partial Class OrificeForm
     Public WithEvents LBL_DesignFactorJct As System.Windows.Forms.Label
     Public WithEvents FRM_Design As System.Windows.Forms.GroupBox
     Public WithEvents CHK_DefaultIconSize As System.Windows.Forms.CheckBox
-    Public WithEvents CMB_IconSize As RENVEVIA.RENVEVIAComboBox
+    Public WithEvents CMB_IconSize As RENVEVIA.AFTComboBox
     Public WithEvents BTN_ChangeIcon As System.Windows.Forms.Button
     Public WithEvents LBL_IconSize As System.Windows.Forms.Label
     Public WithEvents IMG_Icon As System.Windows.Forms.PictureBox
@@ -56,9 +56,9 @@ Partial Class OrificeForm
     Public WithEvents BTN_SelectConstraint_None As System.Windows.Forms.Button
     Public WithEvents BTN_SelectConstraint_All As System.Windows.Forms.Button
     Public WithEvents BTN_SelectConstraint_Invert As System.Windows.Forms.Button
-    Public WithEvents LST_Constraints As RENVEVIA.RENVEVIACheckedListBox
+    Public WithEvents LST_Constraints As RENVEVIA.AFTCheckedListBox
     Public WithEvents BTN_SetJctCost As System.Windows.Forms.Button
-    Public WithEvents LST_CostsInfo As RENVEVIA.RENVEVIAListBox
+    Public WithEvents LST_CostsInfo As RENVEVIA.AFTListBox
     Public WithEvents OPT_IncludeCost_All As System.Windows.Forms.RadioButton
     Public WithEvents OPT_IncludeCost_CostReportOnly As System.Windows.Forms.RadioButton
     Public WithEvents OPT_IncludeCost_DoNotInclude As System.Windows.Forms.RadioButton

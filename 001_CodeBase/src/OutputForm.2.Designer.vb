@@ -66,7 +66,7 @@ Partial Class OutputForm
         Me.SLD_TransientGrid = New System.Windows.Forms.TrackBar()
         Me.Panel3 = New System.Windows.Forms.Panel()
         Me.LBL_Directions = New System.Windows.Forms.Label()
-        Me.pnlTabs = New CodeBase.RENVEVIAPanel()
+        Me.pnlTabs = New CodeBase.AFTPanel()
         Me.P3 = New CodeBase.RENVEVIAPanelXpand()
         Me.TAB_JunctionOutput = New C1.Win.C1Command.C1DockingTab()
         Me.TAB_All_Junctions = New C1.Win.C1Command.C1DockingTabPage()
@@ -80,7 +80,7 @@ Partial Class OutputForm
         Me.TAB_Warnings = New C1.Win.C1Command.C1DockingTabPage()
         Me.TAB_General = New C1.Win.C1Command.C1DockingTabPage()
         Me.RenveviaListCopy1 = New CodeBase.RENVEVIAListCopy()
-        Me.RenveviaLabelPoweredBy1 = New CodeBase.RENVEVIALabelPoweredBy()
+        Me.RenveviaLabelPoweredBy1 = New CodeBase.AFTLabelPoweredBy()
         Me.PIC_TimeStep.SuspendLayout()
         CType(Me.SLD_TimeStep, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.Panel1.SuspendLayout()
@@ -966,7 +966,7 @@ Partial Class OutputForm
         Me.pnlTabs.Controls.Add(Me.P2)
         Me.pnlTabs.Controls.Add(Me.s1)
         Me.pnlTabs.Controls.Add(Me.P1)
-        Me.pnlTabs.FrameStyle = CodeBase.RENVEVIAPanel.FrameStyleEnum.PictureFrame
+        Me.pnlTabs.FrameStyle = CodeBase.AFTPanel.FrameStyleEnum.PictureFrame
         Me.pnlTabs.GradientAngle = 90.0!
         Me.pnlTabs.GradientButtonHoverDark = System.Drawing.SystemColors.Control
         Me.pnlTabs.GradientButtonHoverLight = System.Drawing.SystemColors.Control

@@ -21,7 +21,7 @@ Partial Friend Class OutputForm
     Friend WithEvents RenveviaListCopy1 As CodeBase.RENVEVIAListCopy
     Public WithEvents GRD_ForceSummary As CodeBase.RENVEVIAGrid
     Public WithEvents LST_PFA As System.Windows.Forms.ListBox
-    Friend WithEvents RenveviaLabelPoweredBy1 As CodeBase.RENVEVIALabelPoweredBy
+    Friend WithEvents RenveviaLabelPoweredBy1 As CodeBase.AFTLabelPoweredBy
 #Region "    Problem Directories  Property Procedures "
 
     Public Property PrintFormat As PrintFormatProps

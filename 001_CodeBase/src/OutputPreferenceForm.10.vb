@@ -50,10 +50,10 @@ Partial Friend Class OutputPreferenceForm
             CHK_ShowSubtotals.CheckState = System.Windows.Forms.CheckState.Unchecked
         End If
 
-        Dim UnitIndex As Integer = CMB_UnitStyle.RENVEVIAListGetIndex(OutputData.UnitStyle)
+        Dim UnitIndex As Integer = CMB_UnitStyle.AFTListGetIndex(OutputData.UnitStyle)
         ' If the saved unit style is not in the list, the first entry is selected. If the list is
         ' empty, the index stays -1 and nothing is selected.
-        If UnitIndex < 0 And CMB_UnitStyle.RENVEVIAList.Count > 0 Then
+        If UnitIndex < 0 And CMB_UnitStyle.AFTList.Count > 0 Then
             UnitIndex = 0
         End If
         CMB_UnitStyle.SelectedIndex = UnitIndex
@@ -192,9 +192,9 @@ Partial Friend Class OutputPreferenceForm
             ' set Transient data
             If EmptyString(OutputData.TimeFormat) Then
                 If UnitsExist(TransientControl.TimeStepUnits) Then
-                    CMB_TimeFormat.SelectedItem = CMB_TimeFormat.RENVEVIAList.Item(Find_ComboBox_ListIndex(CMB_TimeFormat, TransientControl.TimeStepUnits, False, False))
+                    CMB_TimeFormat.SelectedItem = CMB_TimeFormat.AFTList.Item(Find_ComboBox_ListIndex(CMB_TimeFormat, TransientControl.TimeStepUnits, False, False))
                 Else
-                    CMB_TimeFormat.SelectedItem = CMB_TimeFormat.RENVEVIAList.Item(Find_ComboBox_ListIndex(CMB_TimeFormat, ParameterData.PreferredUnits(24), False, False))
+                    CMB_TimeFormat.SelectedItem = CMB_TimeFormat.AFTList.Item(Find_ComboBox_ListIndex(CMB_TimeFormat, ParameterData.PreferredUnits(24), False, False))
                 End If
             Else
                 ' This leaves the combo with no selection, so the -1 test below shows whether the
@@ -206,17 +206,17 @@ Partial Friend Class OutputPreferenceForm
                 For J = 1 To 3
                     If OutputData.TimeFormat = ToSTR(J) Then
                         ' Sets display format
-                        CMB_TimeFormat.SelectedItem = CMB_TimeFormat.RENVEVIAList.Item(Find_ComboBox_ListIndex(CMB_TimeFormat, GetNumberFormatTextFromIndex(J), False, False))
+                        CMB_TimeFormat.SelectedItem = CMB_TimeFormat.AFTList.Item(Find_ComboBox_ListIndex(CMB_TimeFormat, GetNumberFormatTextFromIndex(J), False, False))
                         Exit For
                     End If
                 Next J
                 If CMB_TimeFormat.SelectedIndex = -1 Then
-                    CMB_TimeFormat.SelectedItem = CMB_TimeFormat.RENVEVIAList.Item(Find_ComboBox_ListIndex(CMB_TimeFormat, OutputData.TimeFormat, False, False))
+                    CMB_TimeFormat.SelectedItem = CMB_TimeFormat.AFTList.Item(Find_ComboBox_ListIndex(CMB_TimeFormat, OutputData.TimeFormat, False, False))
                 End If
             End If
             ' The last fallback is the first item, so the time format combo never stays empty.
             If CMB_TimeFormat.SelectedIndex < 0 Then
-                CMB_TimeFormat.SelectedItem = CMB_TimeFormat.RENVEVIAList.Item(0)
+                CMB_TimeFormat.SelectedItem = CMB_TimeFormat.AFTList.Item(0)
             End If
         End If
 
@@ -237,13 +237,13 @@ Partial Friend Class OutputPreferenceForm
             TempDelta(J).UpJct = JctDeltas(J).UpJct
             TempDelta(J).DownJct = JctDeltas(J).DownJct
             ' Each list entry carries its delta type as its value.
-            LST_Deltas.RENVEVIAListAdd(BuildDeltaString(J), TempDelta(J).DeltaType)
+            LST_Deltas.AFTListAdd(BuildDeltaString(J), TempDelta(J).DeltaType)
         Next
 
         ' A scroll bar's Value can reach at most Maximum - LargeChange + 1, so this makes the last
         ' reachable value equal the last list index. For example, 5 items with LargeChange 3 give
         ' Maximum 6, and the highest value is 6 - 3 + 1 = 4.
-        VSC_DeltaList.Maximum = (LST_Deltas.RENVEVIAList.Count - 1) + VSC_DeltaList.LargeChange - 1
+        VSC_DeltaList.Maximum = (LST_Deltas.AFTList.Count - 1) + VSC_DeltaList.LargeChange - 1
 
         ' Build grid
         SetupScenarioColorGrid()
@@ -355,9 +355,9 @@ Partial Friend Class OutputPreferenceForm
         Dim index As Integer
         Dim JctIndex As Integer
         With LST_ShowJcts
-            For index = 0 To .RENVEVIAList.Count - 1
+            For index = 0 To .AFTList.Count - 1
                 ' Each item's Value holds the junction index, not its list position.
-                JctIndex = LST_ShowJcts.RENVEVIAList.Item(index).Value
+                JctIndex = LST_ShowJcts.AFTList.Item(index).Value
                 ' Any nonzero ShowInOutput counts as shown.
                 .SetItemChecked(index, JctObj(JctIndex).ShowInOutput <> 0)
             Next index
@@ -372,9 +372,9 @@ Partial Friend Class OutputPreferenceForm
         Dim PipeIndex As Integer
 
         With LST_ShowPipes
-            For index = 0 To .RENVEVIAList.Count - 1
+            For index = 0 To .AFTList.Count - 1
                 ' Each item's Value holds the pipe index, not its list position.
-                PipeIndex = LST_ShowPipes.RENVEVIAList.Item(index).Value
+                PipeIndex = LST_ShowPipes.AFTList.Item(index).Value
                 .SetItemChecked(index, PipeObj(PipeIndex).ShowInOutput <> 0)
             Next index
             .SelectedIndex = -1

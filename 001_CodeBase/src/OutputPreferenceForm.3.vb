@@ -72,7 +72,7 @@ Partial Public Class OutputPreferenceForm
                     ThisCError = True
                 End If
                 If ThisCError = True Then
-                    LST_OutputTypeParameters.RENVEVIAListAdd(.OutputCtrlName, .ID)
+                    LST_OutputTypeParameters.AFTListAdd(.OutputCtrlName, .ID)
                     Dim tmpKey As String
                     Dim TVNode, TVNode2 As TreeNode
                     ' Only pipe and junction parameters get a tree node; other types appear in the

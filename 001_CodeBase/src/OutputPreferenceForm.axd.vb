@@ -213,18 +213,18 @@ Partial Friend Class OutputPreferenceForm
                 ' Only units with normal status are offered. Item data is the unit's index in
                 ' UnitFamily.
                 If UnitFamily(UNIT_TIME).UnitType(index).Status = UT_STATUS_NORMAL Then
-                    Call .RENVEVIAListAdd(UnitFamily(UNIT_TIME).UnitType(index).Name, index)
+                    Call .AFTListAdd(UnitFamily(UNIT_TIME).UnitType(index).Name, index)
                 End If
             Next index
             ' These number-format entries reuse item data 1 to 3, overlapping the unit indices
             ' added above.
             For index = 1 To 3 'only allow for showing/hiding hours
-                Call .RENVEVIAListAdd(GetNumberFormatTextFromIndex(index), index)
+                Call .AFTListAdd(GetNumberFormatTextFromIndex(index), index)
             Next index
             Call .BindEnd()
-            .SelectedItem = .RENVEVIAList((Find_ComboBox_ListIndex(CMB_TimeFormat, ParameterData.PreferredUnits(PREF_UNIT_TIME), False, False)))
+            .SelectedItem = .AFTList((Find_ComboBox_ListIndex(CMB_TimeFormat, ParameterData.PreferredUnits(PREF_UNIT_TIME), False, False)))
             ' If the preferred time unit is not in the list, the first entry is selected.
-            If .SelectedIndex = -1 Then .SelectedItem = .RENVEVIAList(0)
+            If .SelectedIndex = -1 Then .SelectedItem = .AFTList(0)
         End With
     End Sub
     Private Sub VSC_DeltaList_Scroll(ByVal eventSender As Object, ByVal eventArgs As System.Windows.Forms.ScrollEventArgs) Handles VSC_DeltaList.Scroll
@@ -348,7 +348,7 @@ Partial Friend Class OutputPreferenceForm
         estr = "Setting current window output selections as the default will erase all previous user default settings."
         estr = estr & " Are you sure you want to change the user defaults?"
         ' Confirmation comes first because the write replaces every existing user default.
-        response = MsgBox(estr, MsgBoxStyle.Question + MsgBoxStyle.YesNo, RENVEVIAAppName)
+        response = MsgBox(estr, MsgBoxStyle.Question + MsgBoxStyle.YesNo, AFTAppName)
         If response = MsgBoxResult.No Then Exit Sub 'Msgbox Cancel button
 
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
@@ -391,7 +391,7 @@ Partial Friend Class OutputPreferenceForm
                 If Err.Number <> 0 Then
                     LineOut = "The following error occurred while saving to file:" & vbCrLf & vbCrLf
                     LineOut = LineOut & Space(6) & CMDialogErrorCheck(Err.Number)
-                    Call MsgBox(LineOut, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+                    Call MsgBox(LineOut, MsgBoxStyle.Exclamation, AFTAppName)
                     Exit Sub
                 End If
         End Select
@@ -510,7 +510,7 @@ Partial Friend Class OutputPreferenceForm
             ElseIf Err.Number <> 0 Then
                 LineOut = "The following error occurred while reading file:" & vbCrLf & vbCrLf
                 LineOut = LineOut & Space(6) & CMDialogErrorCheck(Err.Number)
-                Call MsgBox(LineOut, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+                Call MsgBox(LineOut, MsgBoxStyle.Exclamation, AFTAppName)
                 GoTo Error_Handler
             Else
                 FileName = FORMMDI.CMDialogOpen.FileName

@@ -59,7 +59,7 @@ Partial Friend Class PipeForm
                     Dscr = Dscr & vbCrLf & vbCrLf & "Do you want to change the pipe number here?"
                     ' DefaultButton2 makes Cancel the default, so pressing Enter keeps the old
                     ' number.
-                    response = MsgBox(Dscr, MsgBoxStyle.OkCancel Or MsgBoxStyle.Question Or MsgBoxStyle.DefaultButton2, RENVEVIAAppName)
+                    response = MsgBox(Dscr, MsgBoxStyle.OkCancel Or MsgBoxStyle.Question Or MsgBoxStyle.DefaultButton2, AFTAppName)
                     If response = MsgBoxResult.Cancel Then GoTo TXT_PipeNumber_Reset
                 End If
             End If
@@ -69,7 +69,7 @@ Partial Friend Class PipeForm
 ' then restores the stored number. Choosing Cancel on the parent-scenario prompt jumps straight to
 ' the reset and shows no message.
 TXT_PipeNumber_Err:
-        MsgBox(Dscr, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+        MsgBox(Dscr, MsgBoxStyle.Exclamation, AFTAppName)
 TXT_PipeNumber_Reset:
         With TXT_PipeNumber
             .Text = ToSTR(PipeObj(CurrentPipeIndex).Number)
@@ -103,7 +103,7 @@ TXT_PipeNumber_Reset:
         If LST_Summary.Items.Count > 0 Then
             Msg = "Detailed fitting & loss values currently exist. Do you want"
             Msg = Msg & " to discard those values?"
-            response = MsgBox(Msg, MsgBoxStyle.Question Or MsgBoxStyle.YesNo, RENVEVIAAppName)
+            response = MsgBox(Msg, MsgBoxStyle.Question Or MsgBoxStyle.YesNo, AFTAppName)
             If response = MsgBoxResult.No Then  'means No
                 KeyCode = 0
                 ' Declining the discard puts back the stored total, so the typed key does not
@@ -137,12 +137,12 @@ TXT_PipeNumber_Reset:
                 .Text = ToSTR(CSingle(.Text, False, False))
                 ' Friction types 4 and 3 reject zero as well as negative values. Any other type
                 ' accepts zero but rejects a negative value.
-                If TestVal <= 0 And CMB_FrictionType.RENVEVIAListSelectedValue = 4 Then
+                If TestVal <= 0 And CMB_FrictionType.AFTListSelectedValue = 4 Then
                     Dscr = "Negative or zero friction factor values are not accepted. Please"
                     Dscr = Dscr & " enter a new friction factor that has a positive value."
                     GoTo TXT_Friction_Err
                 End If
-                If TestVal <= 0 And CMB_FrictionType.RENVEVIAListSelectedValue = 3 Then
+                If TestVal <= 0 And CMB_FrictionType.AFTListSelectedValue = 3 Then
                     Dscr = "Negative or zero Hazen-Williams factors factor values are not accepted. Please"
                     Dscr = Dscr & " enter a new Hazen-Williams factor that has a positive value."
                     GoTo TXT_Friction_Err
@@ -156,7 +156,7 @@ TXT_PipeNumber_Reset:
         End With
         Exit Sub
 TXT_Friction_Err:
-        MsgBox(Dscr, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+        MsgBox(Dscr, MsgBoxStyle.Exclamation, AFTAppName)
         With TXT_Friction
             ' A negative entry is replaced by its absolute value as a suggestion, e.g. -0.05
             ' becomes 0.05. Other errors clear the box.
@@ -204,7 +204,7 @@ TXT_Friction_Err:
 
         Exit Sub
 TXT_TotalLosses_Err:
-        MsgBox(Dscr, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+        MsgBox(Dscr, MsgBoxStyle.Exclamation, AFTAppName)
         With TXT_TotalLosses
             If TestVal < 0 Then
                 .Text = ToSTR(-TestVal)
@@ -256,7 +256,7 @@ TXT_TotalLosses_Err:
         LastRoughness = TXT_Friction.Text
         LastRoughnessUnits = CMB_FrictionUnits.Text
 
-        LastGeometryType = CMB_Geometry.RENVEVIAListSelectedValue
+        LastGeometryType = CMB_Geometry.AFTListSelectedValue
         LastDiameter = Trim(TXT_InnerDiameter.Text)
         LastDiameterUnits = Trim(CMB_InnerDiameterUnits.Text)
         LastNonCyl1 = Trim(TXT_NonCylinder1.Text)
@@ -289,7 +289,7 @@ TXT_TotalLosses_Err:
             'These values should be the same, UNLESS the user changed the size range
             'when the two size range pick lists were not visible.
             If Material = CMB_Material.Text And Material = "(User Specified)" Then
-                CMB_Geometry.SelectedIndex = CMB_Geometry.RENVEVIAListGetIndex(LastGeometryType)
+                CMB_Geometry.SelectedIndex = CMB_Geometry.AFTListGetIndex(LastGeometryType)
                 TXT_InnerDiameter.Text = LastDiameter
                 ChangeWasMade = Change_ComboBox_ListIndex(CMB_InnerDiameterUnits, LastDiameterUnits, False, False, False)
                 TXT_NonCylinder1.Text = LastNonCyl1
@@ -310,7 +310,7 @@ TXT_TotalLosses_Err:
                 .BindEnd()
                 'fill material choices
                 With Optimization.PipeSizeRange(index)
-                    CMB_Material.RENVEVIAListAdd(.Material, GetMatNameIndex(.Material))
+                    CMB_Material.AFTListAdd(.Material, GetMatNameIndex(.Material))
                 End With
                 TempIndex = Find_ComboBox_ListIndex(CMB_Material, Material, False, False)
                 UserMaterialSelected = False

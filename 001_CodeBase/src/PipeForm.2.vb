@@ -47,33 +47,33 @@ Partial Friend Class PipeForm
     ''' WithEvents lets Handles clauses bind to these controls' events.
     ''' </summary>
     Public WithEvents BTN_SameAsPrev As System.Windows.Forms.Button
-    Public WithEvents CMB_RestraintType As RENVEVIAComboBox
+    Public WithEvents CMB_RestraintType As AFTComboBox
     Public WithEvents TXT_C1 As System.Windows.Forms.TextBox
     Public WithEvents OPT_Wavespeed_User As System.Windows.Forms.RadioButton
     Public WithEvents OPT_Wavespeed_Calculated As System.Windows.Forms.RadioButton
     Public WithEvents TXT_Wavespeed As System.Windows.Forms.TextBox
-    Public WithEvents CMB_WavespeedUnits As RENVEVIAComboBox
+    Public WithEvents CMB_WavespeedUnits As AFTComboBox
     Public WithEvents LBL_RestraintType As System.Windows.Forms.Label
     Public WithEvents LBL_C1 As System.Windows.Forms.Label
     Public WithEvents LBL_Wavespeed As System.Windows.Forms.Label
     Public WithEvents FRM_Wavespeed As System.Windows.Forms.GroupBox
     Public WithEvents TXT_ModulusElasticity As System.Windows.Forms.TextBox
-    Public WithEvents CMB_ModulusElasticityUnits As RENVEVIAComboBox
+    Public WithEvents CMB_ModulusElasticityUnits As AFTComboBox
     Public WithEvents TXT_WallThickness As System.Windows.Forms.TextBox
-    Public WithEvents CMB_WallThicknessUnits As RENVEVIAComboBox
+    Public WithEvents CMB_WallThicknessUnits As AFTComboBox
     Public WithEvents TXT_PoissonRatio As System.Windows.Forms.TextBox
     Public WithEvents CHK_Scaling As System.Windows.Forms.CheckBox
     Public WithEvents TXT_ScalingFactor As System.Windows.Forms.TextBox
-    Public WithEvents CMB_Material As RENVEVIAComboBox
-    Public WithEvents CMB_NonCylinder1Units As RENVEVIAComboBox
+    Public WithEvents CMB_Material As AFTComboBox
+    Public WithEvents CMB_NonCylinder1Units As AFTComboBox
     Public WithEvents TXT_NonCylinder1 As System.Windows.Forms.TextBox
-    Public WithEvents CMB_NonCylinder2Units As RENVEVIAComboBox
+    Public WithEvents CMB_NonCylinder2Units As AFTComboBox
     Public WithEvents TXT_NonCylinder2 As System.Windows.Forms.TextBox
-    Public WithEvents CMB_Size As RENVEVIAComboBox
-    Public WithEvents CMB_Type As RENVEVIAComboBox
-    Public WithEvents CMB_Geometry As RENVEVIAComboBox
+    Public WithEvents CMB_Size As AFTComboBox
+    Public WithEvents CMB_Type As AFTComboBox
+    Public WithEvents CMB_Geometry As AFTComboBox
     Public WithEvents TXT_InnerDiameter As System.Windows.Forms.TextBox
-    Public WithEvents CMB_InnerDiameterUnits As RENVEVIAComboBox
+    Public WithEvents CMB_InnerDiameterUnits As AFTComboBox
     Public WithEvents LBL_WallThickness As System.Windows.Forms.Label
     Public WithEvents LBL_ModulusElasticity As System.Windows.Forms.Label
     Public WithEvents LBL_PoissonRatio As System.Windows.Forms.Label
@@ -87,16 +87,16 @@ Partial Friend Class PipeForm
     Public WithEvents LBL_InnerDiameter As System.Windows.Forms.Label
     Public WithEvents FRM_Size As System.Windows.Forms.GroupBox
     Public WithEvents BTN_LoadDefaultFrictionDataSet As System.Windows.Forms.Button
-    Public WithEvents CMB_FrictionUnits As RENVEVIAComboBox
+    Public WithEvents CMB_FrictionUnits As AFTComboBox
     Public WithEvents TXT_Friction As System.Windows.Forms.TextBox
-    Public WithEvents CMB_FrictionType As RENVEVIAComboBox
-    Public WithEvents CMB_FrictionDatabase As RENVEVIAComboBox
+    Public WithEvents CMB_FrictionType As AFTComboBox
+    Public WithEvents CMB_FrictionDatabase As AFTComboBox
     Public WithEvents OPT_FrictionDatabase_Unspecified As System.Windows.Forms.RadioButton
     Public WithEvents OPT_FrictionDatabase_Database As System.Windows.Forms.RadioButton
     Public WithEvents FRM_FrictionDatabase As System.Windows.Forms.GroupBox
     Public WithEvents FRM_Friction As System.Windows.Forms.GroupBox
     Public WithEvents TXT_Length As System.Windows.Forms.TextBox
-    Public WithEvents CMB_Length As RENVEVIAComboBox
+    Public WithEvents CMB_Length As AFTComboBox
     Public WithEvents FRM_Length As System.Windows.Forms.GroupBox
     Public WithEvents _FRM_TabFolder_0 As System.Windows.Forms.Panel
 	Public WithEvents TAB_PipeModel As C1.Win.C1Command.C1DockingTabPage

@@ -7,11 +7,11 @@ Partial Friend Class PipeForm
     Inherits System.Windows.Forms.Form
 
     Public WithEvents TXT_HeatFlux As System.Windows.Forms.TextBox
-    Public WithEvents CMB_HeatFluxUnits As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_HeatFluxUnits As CodeBase.AFTComboBox
     Public WithEvents LBL_HeatFlux As System.Windows.Forms.Label
-    Public WithEvents CMB_RefPressureUnits As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_RefPressureUnits As CodeBase.AFTComboBox
     Public WithEvents TXT_RefPressure As System.Windows.Forms.TextBox
-    Public WithEvents CMB_RefPressureUpDown As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_RefPressureUpDown As CodeBase.AFTComboBox
     Public WithEvents OPT_RefPressure_Pressure As System.Windows.Forms.RadioButton
     Public WithEvents OPT_RefPressure_Head As System.Windows.Forms.RadioButton
     Private WithEvents LBL_CostDBDesc As System.Windows.Forms.Label
@@ -21,7 +21,7 @@ Partial Friend Class PipeForm
     Public WithEvents BTN_DAAll As System.Windows.Forms.Button
     Public WithEvents BTN_DANone As System.Windows.Forms.Button
     Public WithEvents BTN_DAManager As System.Windows.Forms.Button
-    Public WithEvents LST_DesignAlerts As CodeBase.RENVEVIACheckedListBox
+    Public WithEvents LST_DesignAlerts As CodeBase.AFTCheckedListBox
     Public WithEvents Label3 As System.Windows.Forms.Label
     Public WithEvents LBL_PlusDynamicLosses As System.Windows.Forms.Label
     Public WithEvents GRD_Equivalent_Lengths As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
@@ -178,7 +178,7 @@ Partial Friend Class PipeForm
 
         'set tabstops in the costs information list box
         Dim iret As Integer
-        iret = SetTabStopsInRENVEVIAListBox(LST_CostsInfo, New Integer() {55})
+        iret = SetTabStopsInAFTListBox(LST_CostsInfo, New Integer() {55})
 
         'hide the Fluid Properties Tab
         TAB_FluidProperties.TabVisible = False

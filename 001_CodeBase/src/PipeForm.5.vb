@@ -14,7 +14,7 @@ Partial Friend Class PipeForm
     ''' value.
     ''' </summary>
     Private Sub TransferOptimizationData()
-        Dim Restore As RENVEVIAListItem
+        Dim Restore As AFTListItem
 
         With FormPipeObj
             If IsAutomatedSizingUsedAny() Then
@@ -198,7 +198,7 @@ Partial Friend Class PipeForm
         TempMsg = TempMsg & " This pipe specification is considered the initial or existing pipe’s properties."
         TempMsg = TempMsg & " Maintenance costs will still be calculated."
 
-        MsgBox(TempMsg, MsgBoxStyle.Information + MsgBoxStyle.OKOnly, RENVEVIAAppName)
+        MsgBox(TempMsg, MsgBoxStyle.Information + MsgBoxStyle.OKOnly, AFTAppName)
     End Sub
 
     Private Sub CHK_PartiallyFull_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CHK_PartiallyFull.CheckStateChanged
@@ -291,16 +291,16 @@ Partial Friend Class PipeForm
         ' ft shown in inches (factor 12) gives 1.5.
         If KSourceIndex(CMB_InsulationDataSource.Text) = InsulationDataSetEnum.Database Then
             TXT_InsulationThickness.Enabled = True
-            MaterialIndex = CMB_Material.RENVEVIAListSelectedValue()
+            MaterialIndex = CMB_Material.AFTListSelectedValue()
             If CMB_Size.SelectedItem Is Nothing Then
                 SizeIndex = -1
             Else
-                SizeIndex = CMB_Size.RENVEVIAListSelectedValue()
+                SizeIndex = CMB_Size.AFTListSelectedValue()
             End If
             If CMB_Type.SelectedItem Is Nothing Then
                 TypeIndex = -1
             Else
-                TypeIndex = CMB_Type.RENVEVIAListSelectedValue()
+                TypeIndex = CMB_Type.AFTListSelectedValue()
             End If
             With PipeMaterialList(MaterialIndex).PipeSize(SizeIndex).PipeType(TypeIndex)
                 PJ = .InsulationDataSetIndex(CMB_InsulationDataName.Text, -1, True)
@@ -426,7 +426,7 @@ Partial Friend Class PipeForm
             End If
             ' For the uninsulated choice both insulation lists are emptied and the thickness
             ' is cleared and locked.
-            If CMB_InsulationType.RENVEVIAListSelectedValue() = 0 Then 'enumerated pipeEnum.NotInsulated=0
+            If CMB_InsulationType.AFTListSelectedValue() = 0 Then 'enumerated pipeEnum.NotInsulated=0
                 LBL_InsulationDataSource.Enabled = False
                 CMB_InsulationDataSource.BindStart()
                 CMB_InsulationDataSource.BindEnd()
@@ -483,7 +483,7 @@ Partial Friend Class PipeForm
         Dim NewPressureVal As Single
         Dim OldValue As String
         Dim Pressure As Single
-        Dim myComboBox As RENVEVIAComboBox
+        Dim myComboBox As AFTComboBox
 
         If EXE_Mode Then
             On Error Resume Next
@@ -548,7 +548,7 @@ Partial Friend Class PipeForm
 
             Else
                 If CMB_RestraintType.SelectedIndex >= 0 Then 'Some Selection made
-                    Size = CalcC1(CMB_RestraintType.RENVEVIAListSelectedValue(), poisson, Wallthickness, ID)
+                    Size = CalcC1(CMB_RestraintType.AFTListSelectedValue(), poisson, Wallthickness, ID)
                     ' The computed C1 replaces any typed value and the box is locked. A result
                     ' of 0 or less leaves the box blank.
                     TXT_C1.Text = ""
@@ -570,7 +570,7 @@ Partial Friend Class PipeForm
         Dim NewPressureVal As Single
         Dim OldValue As String
         Dim Pressure As Single
-        Dim myComboBox As RENVEVIAComboBox
+        Dim myComboBox As AFTComboBox
 
         If EXE_Mode Then
             On Error Resume Next
@@ -610,7 +610,7 @@ Partial Friend Class PipeForm
         Dim NewPressureVal As Single
         Dim OldValue As String
         Dim Pressure As Single
-        Dim myComboBox As RENVEVIAComboBox
+        Dim myComboBox As AFTComboBox
 
         If EXE_Mode Then
             On Error Resume Next

@@ -133,7 +133,7 @@ Partial Friend Class PipeForm
 	
 	Private Sub CMB_ConductivityUnits_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CMB_ConductivityUnits.SelectedIndexChanged
 		
-		Select Case CMB_HeatTransferModel.RENVEVIAListSelectedValue
+		Select Case CMB_HeatTransferModel.AFTListSelectedValue
 			
 			' Only models 2 and 5 show the grid whose headers carry these units, in columns 3 and
 			' 6.
@@ -146,7 +146,7 @@ Partial Friend Class PipeForm
 	
 	Private Sub CMB_ConvectionCoefficientUnits_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CMB_ConvectionCoefficientUnits.SelectedIndexChanged
 		
-		Select Case CMB_HeatTransferModel.RENVEVIAListSelectedValue
+		Select Case CMB_HeatTransferModel.AFTListSelectedValue
 			
 			Case 2, 5
 				
@@ -160,7 +160,7 @@ Partial Friend Class PipeForm
 		
 		' Values 0, 1 and 2 load volumetric, mass and velocity units. Any other value leaves the
 		' list as it is.
-		Select Case CMB_FlowParameterType.RENVEVIAListSelectedValue
+		Select Case CMB_FlowParameterType.AFTListSelectedValue
 			
 			Case 0
 				
@@ -183,7 +183,7 @@ Partial Friend Class PipeForm
 		' refilled.
 		If CMB_FrictionDatabase.SelectedIndex < 0 Then Exit Sub
 		
-		Dim MaterialIndex As Integer = CMB_Material.RENVEVIAListSelectedValue
+		Dim MaterialIndex As Integer = CMB_Material.AFTListSelectedValue
 		
 		Dim SizeIndex As Integer
 		
@@ -193,7 +193,7 @@ Partial Friend Class PipeForm
 			
 		Else
 			
-			SizeIndex = CMB_Size.RENVEVIAListSelectedValue
+			SizeIndex = CMB_Size.AFTListSelectedValue
 			
 		End If
 		
@@ -205,11 +205,11 @@ Partial Friend Class PipeForm
 			
 		Else
 			
-			TypeIndex = CMB_Type.RENVEVIAListSelectedValue
+			TypeIndex = CMB_Type.AFTListSelectedValue
 			
 		End If
 		
-		Dim TableIndex As Integer = CMB_FrictionDatabase.RENVEVIAListSelectedValue
+		Dim TableIndex As Integer = CMB_FrictionDatabase.AFTListSelectedValue
 		
 		' All three selections must be above 0. An empty Size or Type gives -1, so no database
 		' lookup is made until material, size and type are all chosen.
@@ -222,7 +222,7 @@ Partial Friend Class PipeForm
 			CMB_FrictionType.BindStart()
 			' The list gets a single entry, the database's friction model. Together with the
 			' disabled text box, this keeps the database value from being edited.
-			CMB_FrictionType.RENVEVIAListAdd(GetRoughText(PipeTypeRef.FrictionModel(TableIndex)), PipeTypeRef.FrictionModel(TableIndex))
+			CMB_FrictionType.AFTListAdd(GetRoughText(PipeTypeRef.FrictionModel(TableIndex)), PipeTypeRef.FrictionModel(TableIndex))
 			CMB_FrictionType.BindEnd()
 			
 			CMB_FrictionType.SelectedIndex = 0
@@ -249,7 +249,7 @@ Partial Friend Class PipeForm
 				
 				If Change = False Then
 					
-					CMB_FrictionUnits.RENVEVIAListAdd(SolutionUnits)
+					CMB_FrictionUnits.AFTListAdd(SolutionUnits)
 					Change = Change_ComboBox_ListIndex(CMB_FrictionUnits, SolutionUnits)
 					
 				End If
@@ -270,7 +270,7 @@ Partial Friend Class PipeForm
 				
 				If Change = False Then
 					
-					CMB_FrictionUnits.RENVEVIAListAdd(SolutionUnits)
+					CMB_FrictionUnits.AFTListAdd(SolutionUnits)
 					Change = Change_ComboBox_ListIndex(CMB_FrictionUnits, SolutionUnits)
 					
 				End If
@@ -479,23 +479,23 @@ Partial Friend Class PipeForm
 		
 		' Tag holds the geometry value from before this change. The heat-transfer model is
 		' re-applied only when the value really differs.
-		If CInteger(OldIndex) <> CMB_Geometry.RENVEVIAListSelectedValue Then
+		If CInteger(OldIndex) <> CMB_Geometry.AFTListSelectedValue Then
 			
-			If CMB_HeatTransferModel.RENVEVIAListSelectedValue = HeatTransferModelEnum.ModelPipeSegment Then
+			If CMB_HeatTransferModel.AFTListSelectedValue = HeatTransferModelEnum.ModelPipeSegment Then
 				
 				' Selecting the model with value 0 and then the pipe-segment model again makes
 				' SelectedIndexChanged run twice. Re-selecting the current item would raise no
 				' event. The second run rebuilds the heat-transfer tab for the new geometry.
-				CMB_HeatTransferModel.SelectedIndex = CMB_HeatTransferModel.RENVEVIAListGetIndex(0)
+				CMB_HeatTransferModel.SelectedIndex = CMB_HeatTransferModel.AFTListGetIndex(0)
 				
-				CMB_HeatTransferModel.SelectedIndex = CMB_HeatTransferModel.RENVEVIAListGetIndex(HeatTransferModelEnum.ModelPipeSegment)
+				CMB_HeatTransferModel.SelectedIndex = CMB_HeatTransferModel.AFTListGetIndex(HeatTransferModelEnum.ModelPipeSegment)
 				
-			ElseIf CMB_HeatTransferModel.RENVEVIAListSelectedValue = 5 Then 
+			ElseIf CMB_HeatTransferModel.AFTListSelectedValue = 5 Then 
 				
 				' The same forced re-selection as above, for model 5.
-				CMB_HeatTransferModel.SelectedIndex = CMB_HeatTransferModel.RENVEVIAListGetIndex(0)
+				CMB_HeatTransferModel.SelectedIndex = CMB_HeatTransferModel.AFTListGetIndex(0)
 				
-				CMB_HeatTransferModel.SelectedIndex = CMB_HeatTransferModel.RENVEVIAListGetIndex(5)
+				CMB_HeatTransferModel.SelectedIndex = CMB_HeatTransferModel.AFTListGetIndex(5)
 				
 			End If
 			
@@ -526,9 +526,9 @@ Partial Friend Class PipeForm
 		' restored while the form is loading.
 		Dim LastSelectedIndex As Integer = CMB_NumInsulations.SelectedIndex
 		
-		Call ConfigureHeatTransferTab((CMB_HeatTransferModel.RENVEVIAListSelectedValue))
+		Call ConfigureHeatTransferTab((CMB_HeatTransferModel.AFTListSelectedValue))
 		
-		Select Case CMB_HeatTransferModel.RENVEVIAListSelectedValue
+		Select Case CMB_HeatTransferModel.AFTListSelectedValue
 			
 			Case 0, 1, 3, 4
 				
@@ -554,7 +554,7 @@ Partial Friend Class PipeForm
 						
 					Else
 						
-						CMB_NumInsulations.RENVEVIAListSetSelectedItem((LastSelectedIndex))
+						CMB_NumInsulations.AFTListSetSelectedItem((LastSelectedIndex))
 						
 					End If
 					
@@ -574,7 +574,7 @@ Partial Friend Class PipeForm
 		End If
 		
 		' This is updated last so that the branches above compare against the previous model.
-		LastHTModelType = CMB_HeatTransferModel.RENVEVIAListSelectedValue
+		LastHTModelType = CMB_HeatTransferModel.AFTListSelectedValue
 		
 	End Sub
 	
@@ -636,7 +636,7 @@ Partial Friend Class PipeForm
 					ErrMsg = "A tube diameter greater than a coil diameter is not physically meaningful. Please"
 					ErrMsg = ErrMsg & " select a tube diameter that is smaller than the coil diameter."
 					
-					Call MsgBox(ErrMsg, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, RENVEVIAAppName)
+					Call MsgBox(ErrMsg, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, AFTAppName)
 					
 					With TXT_InnerDiameter
 						

@@ -21,15 +21,15 @@ Partial Friend Class PipeForm
         If Not LoadFlag Then
             TransferMSTandFrictionData(FormPipeObj, False)
             If COMPDATA.SystemData.HeatXferAvailable = 0 Then TransferInsulationData(FormPipeObj) Else TransferHeatTransferData(FormPipeObj)
-            If CMB_HeatTransferModel.RENVEVIAListSelectedValue = 2 Or CMB_HeatTransferModel.RENVEVIAListSelectedValue = 5 Then UpdateHTGridThickness()
+            If CMB_HeatTransferModel.AFTListSelectedValue = 2 Or CMB_HeatTransferModel.AFTListSelectedValue = 5 Then UpdateHTGridThickness()
         End If
 
         ' PipeSizeIndex holds the material selection here, and TempIndex2 the size.
-        PipeSizeIndex = CMB_Material.RENVEVIAListSelectedValue
+        PipeSizeIndex = CMB_Material.AFTListSelectedValue
         ' No selection gives -1, so the guard below fails and nothing is looked up. Index 0 is
         ' skipped the same way.
-        If CMB_Size.SelectedItem Is Nothing Then TempIndex2 = -1 Else TempIndex2 = CMB_Size.RENVEVIAListSelectedValue
-        If CMB_Type.SelectedItem Is Nothing Then PipeTypeIndex = -1 Else PipeTypeIndex = CMB_Type.RENVEVIAListSelectedValue
+        If CMB_Size.SelectedItem Is Nothing Then TempIndex2 = -1 Else TempIndex2 = CMB_Size.AFTListSelectedValue
+        If CMB_Type.SelectedItem Is Nothing Then PipeTypeIndex = -1 Else PipeTypeIndex = CMB_Type.AFTListSelectedValue
         If PipeSizeIndex > 0 And TempIndex2 > 0 And PipeTypeIndex > 0 Then
             ThisPipeType = COMPDATA.PipeMaterialList(PipeSizeIndex).PipeSize(TempIndex2).PipeType(PipeTypeIndex)
 
@@ -88,7 +88,7 @@ Partial Friend Class PipeForm
                 Call LoadMSTandFrictionData(FormPipeObj, False, 2)
                 If IsHeatTransferModeled() Then
                     Call LoadHeatTransferData(FormPipeObj)
-                    If CMB_HeatTransferModel.RENVEVIAListSelectedValue = 2 Or CMB_HeatTransferModel.RENVEVIAListSelectedValue = 5 Then UpdateHTGridThickness()
+                    If CMB_HeatTransferModel.AFTListSelectedValue = 2 Or CMB_HeatTransferModel.AFTListSelectedValue = 5 Then UpdateHTGridThickness()
                 End If
             End If
 
@@ -250,7 +250,7 @@ Partial Friend Class PipeForm
         If CHK_PartiallyFull.CheckState = System.Windows.Forms.CheckState.Checked And CHK_UsePipeElev.CheckState = System.Windows.Forms.CheckState.Checked Then
             ErrorString = "Partially filled pipe methods only work accurately with straight pipes. " & _
                           "Intermediate elevations cannot be accurately modeled at the same time."
-            MsgBox(ErrorString, MsgBoxStyle.Information, RENVEVIAAppName)
+            MsgBox(ErrorString, MsgBoxStyle.Information, AFTAppName)
             CloseFormFlag = False
         End If
 
@@ -264,7 +264,7 @@ Partial Friend Class PipeForm
                           "The length of pipe for elevation #" & _
                           ToSTR(TempIndex) & " is negative. Please adjust the total pipe length " & _
                           "or the other intermediate pipe lengths."
-            MsgBox(ErrorString, MsgBoxStyle.Information, RENVEVIAAppName)
+            MsgBox(ErrorString, MsgBoxStyle.Information, AFTAppName)
             CloseFormFlag = False
         End If
 
@@ -283,7 +283,7 @@ Partial Friend Class PipeForm
                     ' rejected as well.
                     If Convert_To_Feet(CMB_NonCylinder1Units.Text) * CSingle(TXT_NonCylinder1.Text, False, False) <= Convert_To_Feet(CMB_NonCylinder2Units.Text) * CSingle(TXT_NonCylinder2.Text, False, False) Then
                         ErrorString = "Outer Pipe inner diameter must be greater than the Inner Pipe outer diameter."
-                        MsgBox(ErrorString, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+                        MsgBox(ErrorString, MsgBoxStyle.Exclamation, AFTAppName)
                         CloseFormFlag = False
                     End If
 
@@ -296,7 +296,7 @@ Partial Friend Class PipeForm
                     If Convert_To_Feet(CMB_InnerDiameterUnits.Text) * CSingle(TXT_InnerDiameter.Text, False, False) >= Convert_To_Feet(CMB_NonCylinder1Units.Text) * CSingle(TXT_NonCylinder1.Text, False, False) Then
                         ErrorString = "A tube diameter greater than a coil diameter is not physically meaningful. Please"
                         ErrorString = ErrorString & " select a tube diameter that is smaller than the coil diameter."
-                        MsgBox(ErrorString, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+                        MsgBox(ErrorString, MsgBoxStyle.Exclamation, AFTAppName)
                         CloseFormFlag = False
                     End If
 
@@ -309,11 +309,11 @@ Partial Friend Class PipeForm
             ' LogicalTempFlag marks internal insulation, as the messages below show. It is set by
             ' model 2 or 5 with more than 3 insulations, or by insulation type 2.
             LogicalTempFlag = False
-            If (CMB_HeatTransferModel.RENVEVIAListSelectedValue = 2 Or CMB_HeatTransferModel.RENVEVIAListSelectedValue = 5) And CMB_NumInsulations.RENVEVIAListSelectedValue > 3 Then
+            If (CMB_HeatTransferModel.AFTListSelectedValue = 2 Or CMB_HeatTransferModel.AFTListSelectedValue = 5) And CMB_NumInsulations.AFTListSelectedValue > 3 Then
                 LogicalTempFlag = True
             Else
                 If CMB_InsulationType.SelectedItem IsNot Nothing Then
-                    If CMB_InsulationType.RENVEVIAListSelectedValue = 2 Then LogicalTempFlag = True
+                    If CMB_InsulationType.AFTListSelectedValue = 2 Then LogicalTempFlag = True
                 End If
             End If
 
@@ -324,21 +324,21 @@ Partial Friend Class PipeForm
                 If LogicalTempFlag2 Then
                     ErrorString = "The internal insulation thickness entered is greater than the inside pipe dimensions."
                     ErrorString = ErrorString & " Please change the internal insulation thickness."
-                    MsgBox(ErrorString, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+                    MsgBox(ErrorString, MsgBoxStyle.Exclamation, AFTAppName)
                     CloseFormFlag = False
                 End If
             End If
 
             If CHK_Scaling.CheckState = System.Windows.Forms.CheckState.Checked And LogicalTempFlag Then
                 ErrorString = "Cannot model internal insulation and pipe scaling at the same time."
-                MsgBox(ErrorString, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+                MsgBox(ErrorString, MsgBoxStyle.Exclamation, AFTAppName)
                 CloseFormFlag = False
             End If
         End If
 
         'CONTINUE THE CHECKS IF DATA ABOVE IS OK AND PIPE IS INSULATED.
 
-        If CMB_HeatTransferModel.RENVEVIAListSelectedValue = 3 Or CMB_HeatTransferModel.RENVEVIAListSelectedValue = 4 Then GoTo Jump
+        If CMB_HeatTransferModel.AFTListSelectedValue = 3 Or CMB_HeatTransferModel.AFTListSelectedValue = 4 Then GoTo Jump
         If Not CloseFormFlag Then GoTo Jump
         If FailFlag Then GoTo Jump
 

@@ -35,7 +35,7 @@ Partial Class PipeSplit_Form
         Me.LBL_0 = New System.Windows.Forms.Label()
         Me.LBL_PipeEnd = New System.Windows.Forms.Label()
         Me.GroupBox1 = New System.Windows.Forms.GroupBox()
-        Me.TRB_PipePercentage = New RENVEVIATrackBar()
+        Me.TRB_PipePercentage = New AFTTrackBar()
         Me.GroupBox1.SuspendLayout()
         Me.SuspendLayout()
         '
@@ -184,7 +184,7 @@ Partial Class PipeSplit_Form
         Me.TRB_PipePercentage.ColorBarPen = System.Drawing.SystemColors.ControlDark
         Me.TRB_PipePercentage.ColorElapsedInner = System.Drawing.Color.LawnGreen
         Me.TRB_PipePercentage.ColorElapsedOuter = System.Drawing.Color.LimeGreen
-        Me.TRB_PipePercentage.ColorScheme = RENVEVIATrackBar.ColorSchemes.RENVEVIAGreen
+        Me.TRB_PipePercentage.ColorScheme = AFTTrackBar.ColorSchemes.AFTGreen
         Me.TRB_PipePercentage.ColorThumbInner = System.Drawing.SystemColors.Control
         Me.TRB_PipePercentage.ColorThumbOuter = System.Drawing.SystemColors.Control
         Me.TRB_PipePercentage.ColorThumbPen = System.Drawing.SystemColors.ControlDark
@@ -239,7 +239,7 @@ Partial Class PipeSplit_Form
     Friend WithEvents LBL_pipeA As System.Windows.Forms.Label
     Friend WithEvents LBL_pipeB As System.Windows.Forms.Label
     Friend WithEvents TXT_PercentageB As System.Windows.Forms.TextBox
-    Friend WithEvents TRB_PipePercentage As RENVEVIATrackBar
+    Friend WithEvents TRB_PipePercentage As AFTTrackBar
     Friend WithEvents LBL_0 As System.Windows.Forms.Label
     Friend WithEvents LBL_PipeEnd As System.Windows.Forms.Label
     Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox

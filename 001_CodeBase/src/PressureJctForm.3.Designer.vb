@@ -14,7 +14,7 @@ Partial Class PressureJctForm
     Public WithEvents BTN_ClearText As System.Windows.Forms.Button
     Public WithEvents _FRM_TabFolder_5 As System.Windows.Forms.Panel
     Public WithEvents TAB_Notes As C1.Win.C1Command.C1DockingTabPage
-    Public WithEvents LST_Undefined As CodeBase.RENVEVIAListBox
+    Public WithEvents LST_Undefined As CodeBase.AFTListBox
     Public WithEvents LBL_Undefined As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_6 As System.Windows.Forms.Panel
     Public WithEvents TAB_Status As C1.Win.C1Command.C1DockingTabPage

@@ -182,21 +182,21 @@ Partial Friend Class PressureJctForm
 							' A negative EventParameter means no event is stored, so the event
 							' combos keep their defaults.
 							If .EventParameter(idx) >= 0 Then
-								Index = CMB_EventParameter_FirstEvent.RENVEVIAListGetIndex(.EventParameter(idx))
+								Index = CMB_EventParameter_FirstEvent.AFTListGetIndex(.EventParameter(idx))
 								' A lookup result of -1 means the stored value is not in the list.
 								' The current selection is then left unchanged.
 								If Index >= 0 Then CMB_EventParameter_FirstEvent.SelectedIndex = Index
-								Index = CMB_EventOperator_FirstEvent.RENVEVIAListGetIndex(.EventOperator(idx))
+								Index = CMB_EventOperator_FirstEvent.AFTListGetIndex(.EventOperator(idx))
 								If Index >= 0 Then CMB_EventOperator_FirstEvent.SelectedIndex = Index
 								Value = Change_ComboBox_ListIndex(CMB_EventValueUnits_FirstEvent, .EventValueUnits(idx), False, False, False)
 								If Value = True Then TXT_EventValue_FirstEvent.Text = ToSTR(.EventValue(idx))
-								Index = CMB_EventFirstLocation_FirstEvent.RENVEVIAListGetIndex(.EventFirstLocation(idx))
+								Index = CMB_EventFirstLocation_FirstEvent.AFTListGetIndex(.EventFirstLocation(idx))
 								If Index >= 0 Then CMB_EventFirstLocation_FirstEvent.SelectedIndex = Index
-								Index = CMB_EventFirstObject_FirstEvent.RENVEVIAListGetIndex(.EventFirstObject(idx))
+								Index = CMB_EventFirstObject_FirstEvent.AFTListGetIndex(.EventFirstObject(idx))
 								If Index >= 0 Then CMB_EventFirstObject_FirstEvent.SelectedIndex = Index
-								Index = CMB_EventSecondLocation_FirstEvent.RENVEVIAListGetIndex(.EventSecondLocation(idx))
+								Index = CMB_EventSecondLocation_FirstEvent.AFTListGetIndex(.EventSecondLocation(idx))
 								If Index >= 0 Then CMB_EventSecondLocation_FirstEvent.SelectedIndex = Index
-								Index = CMB_EventSecondObject_FirstEvent.RENVEVIAListGetIndex(.EventSecondObject(idx))
+								Index = CMB_EventSecondObject_FirstEvent.AFTListGetIndex(.EventSecondObject(idx))
 								If Index >= 0 Then CMB_EventSecondObject_FirstEvent.SelectedIndex = Index
 							End If
 						End If
@@ -204,19 +204,19 @@ Partial Friend Class PressureJctForm
 						If .AbsoluteTime >= 2 Then
 							LoadEventsinCombo(CMB_EventParameter_SecondEvent)
 							If .EventParameter(idx) >= 0 Then
-								Index = CMB_EventParameter_SecondEvent.RENVEVIAListGetIndex(.EventParameter(idx))
+								Index = CMB_EventParameter_SecondEvent.AFTListGetIndex(.EventParameter(idx))
 								If Index >= 0 Then CMB_EventParameter_SecondEvent.SelectedIndex = Index
-								Index = CMB_EventOperator_SecondEvent.RENVEVIAListGetIndex(.EventOperator(idx))
+								Index = CMB_EventOperator_SecondEvent.AFTListGetIndex(.EventOperator(idx))
 								If Index >= 0 Then CMB_EventOperator_SecondEvent.SelectedIndex = Index
 								Value = Change_ComboBox_ListIndex(CMB_EventValueUnits_SecondEvent, .EventValueUnits(idx), False, False, False)
 								If Value = True Then TXT_EventValue_SecondEvent.Text = ToSTR(.EventValue(idx))
-								Index = CMB_EventFirstLocation_SecondEvent.RENVEVIAListGetIndex(.EventFirstLocation(idx))
+								Index = CMB_EventFirstLocation_SecondEvent.AFTListGetIndex(.EventFirstLocation(idx))
 								If Index >= 0 Then CMB_EventFirstLocation_SecondEvent.SelectedIndex = Index
-								Index = CMB_EventFirstObject_SecondEvent.RENVEVIAListGetIndex(.EventFirstObject(idx))
+								Index = CMB_EventFirstObject_SecondEvent.AFTListGetIndex(.EventFirstObject(idx))
 								If Index >= 0 Then CMB_EventFirstObject_SecondEvent.SelectedIndex = Index
-								Index = CMB_EventSecondLocation_SecondEvent.RENVEVIAListGetIndex(.EventSecondLocation(idx))
+								Index = CMB_EventSecondLocation_SecondEvent.AFTListGetIndex(.EventSecondLocation(idx))
 								If Index >= 0 Then CMB_EventSecondLocation_SecondEvent.SelectedIndex = Index
-								Index = CMB_EventSecondObject_SecondEvent.RENVEVIAListGetIndex(.EventSecondObject(idx))
+								Index = CMB_EventSecondObject_SecondEvent.AFTListGetIndex(.EventSecondObject(idx))
 								If Index >= 0 Then CMB_EventSecondObject_SecondEvent.SelectedIndex = Index
 							End If
 						End If
@@ -385,7 +385,7 @@ Partial Friend Class PressureJctForm
 		If Index > 0 Then
 			' The entry's item data is the parent array index. SelectedIndex is reset to -1 so the
 			' parent entry is not chosen by default.
-			CMB_SameAs.RENVEVIAListInsert(0, "Parent Junction Data", Index)
+			CMB_SameAs.AFTListInsert(0, "Parent Junction Data", Index)
 			CMB_SameAs.SelectedIndex = -1
 		End If
 		

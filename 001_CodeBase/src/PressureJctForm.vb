@@ -69,9 +69,9 @@ Partial Friend Class PressureJctForm
     ''' These fields are declared WithEvents, so assigning a new instance to one moves its
     ''' Handles-clause handlers to that instance. Setting a field to Nothing unhooks them.
     ''' </summary>
-    Public WithEvents CMB_SameAs As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_SameAs As CodeBase.AFTComboBox
     Public WithEvents BTN_Jump As System.Windows.Forms.Button
-    Public WithEvents CMB_Name As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_Name As CodeBase.AFTComboBox
     Public WithEvents BTN_OK As System.Windows.Forms.Button
 
     Friend WithEvents mEditGrid As System.Windows.Forms.ContextMenuStrip

@@ -53,7 +53,7 @@ Partial Friend Class PressureNotDefinedForm
     Private Sub PressureNotDefinedForm_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
         Call SetFonts(Me)
         IsSystemCurve = False
-        LBL_Message.Text = RENVEVIAAppName & " requires a pressure to be defined somewhere in the network to be used as a reference point.  Additional reference pressures must also be supplied in certain cases, such as upstream of a PRV.  Below is a list of the junctions that do not have a reference pressure defined on the upstream side, downstream side or both.  Please click on OK and correct the problems.  Click the Help button for additional information."
+        LBL_Message.Text = AFTAppName & " requires a pressure to be defined somewhere in the network to be used as a reference point.  Additional reference pressures must also be supplied in certain cases, such as upstream of a PRV.  Below is a list of the junctions that do not have a reference pressure defined on the upstream side, downstream side or both.  Please click on OK and correct the problems.  Click the Help button for additional information."
         Call SizeGridGeneric(GRD_PressuresNotDefined, 10, 0, False, False)
 
     End Sub
@@ -74,7 +74,7 @@ Partial Friend Class PressureNotDefinedForm
             Dim stmp As String
             mvarIsSystemCurve = Value
             If Value = True Then
-                stmp = "The process of making a pump/system curve requires " & RENVEVIAAppName
+                stmp = "The process of making a pump/system curve requires " & AFTAppName
                 stmp = stmp & " to change pumps with curves to pumps with assigned flows. Click the Graph Data window Information button."
                 stmp = stmp & " The system curve cannot be created because this mode configuration lacks a reference pressure."
                 stmp = stmp & " Click the Help button for additional information."
@@ -95,7 +95,7 @@ Partial Friend Class PressureNotDefinedForm
             Dim stmp As String
             mvarIsSystemCurve = Value
             If Value = True Then
-                stmp = RENVEVIAAppName & " has changed a junction state that has isolated part of the system."
+                stmp = AFTAppName & " has changed a junction state that has isolated part of the system."
                 stmp = stmp & " This can happen, for example, when a valve closes or a pump starts operating in a controlled manner."
                 stmp = stmp & " This new model configuration now is NOT defined beacuse there is one or more areas that do not have a reference pressure defined."
                 stmp = stmp & " Below is a list of the junctions that do not have a reference pressure, defined on the upstream side, downstream side or both."

@@ -87,7 +87,7 @@ Partial Friend Module PrimaryWindowTools
     For i = 1 To WkspGroups.NumGroups
       ' Only common-size groups are listed. UserData keeps the group's 1-based position, which is
       ' the value WorkspacePipeLinkColorMode is compared against.
-      If WkspGroups(i).GroupType = Group_Cls.grouptypeEnum.grouptypeCommonSize Then
+      If WkspGroups(i).GroupType = CGroup.grouptypeEnum.grouptypeCommonSize Then
         NeedAdd = True
         Dim bar = New AFTBarButtonItem
         bar.Text = WkspGroups(i).GroupName
@@ -335,7 +335,7 @@ Partial Friend Module PrimaryWindowTools
   End Sub
   Public Sub LoadGraphTransientJunctionLinks()
 
-    Dim JctID As JunctionCommon
+    Dim JctID As CJctCommon
     ' Only the first selected junction is used. With nothing selected, JctID stays Nothing and no
     ' links are added.
     If SelectedObjs.NumSelectedJcts > 0 Then JctID = JctObj(SelectedObjs.GetSelectedJcts(0))

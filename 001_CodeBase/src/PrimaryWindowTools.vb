@@ -59,7 +59,7 @@ Partial Module PrimaryWindowTools
         Dim i, ii As Integer
         Dim Item As RENVEVIABarItem
         Dim RENVEVIABtn As RENVEVIABarItem
-        Dim RENVEVIASub As RENVEVIABarSubItem
+        Dim RENVEVIASub As AFTBarSubItem
         Dim LC As DevExpress.XtraBars.BarItemLink
         Dim FLC As DevExpress.XtraBars.BarItemLink
         Dim Separator As Boolean
@@ -84,8 +84,8 @@ Partial Module PrimaryWindowTools
             If i Then Separator = True
 
             'For Submenus (parents)
-            If TypeOf LC.Item Is RENVEVIABarSubItem Then
-                RENVEVIASub = CType(LC.Item, RENVEVIABarSubItem)
+            If TypeOf LC.Item Is AFTBarSubItem Then
+                RENVEVIASub = CType(LC.Item, AFTBarSubItem)
                 For Each FLC In RENVEVIASub.CommandLinks
                     i = CheckToolVisible(PrimaryWindow, FLC)
                     FLC.Visible = CBool(i)
@@ -107,8 +107,8 @@ Partial Module PrimaryWindowTools
             LC.Visible = CBool(i)
             If i Then Separator = True
             'For Submenus (parents)
-            If TypeOf LC.Item Is RENVEVIABarSubItem Then
-                RENVEVIASub = CType(LC.Item, RENVEVIABarSubItem)
+            If TypeOf LC.Item Is AFTBarSubItem Then
+                RENVEVIASub = CType(LC.Item, AFTBarSubItem)
                 ' The children of these two colour submenus are always shown. Only the parent link
                 ' is filtered.
                 If RENVEVIASub.Name = FORMMDI.tb_Optimization_ColorLinks.Name Or RENVEVIASub.Name = FORMMDI.tb_View_ColorDRs.Name Then
@@ -138,8 +138,8 @@ Partial Module PrimaryWindowTools
             If i Then Separator = True
 
             'For Submenus (parents)
-            If TypeOf LC.Item Is RENVEVIABarSubItem Then
-                RENVEVIASub = CType(LC.Item, RENVEVIABarSubItem)
+            If TypeOf LC.Item Is AFTBarSubItem Then
+                RENVEVIASub = CType(LC.Item, AFTBarSubItem)
                 For Each FLC In RENVEVIASub.CommandLinks
                     i = CheckToolVisible(PrimaryWindow, FLC)
                     FLC.Visible = CBool(i)
@@ -165,8 +165,8 @@ Partial Module PrimaryWindowTools
             If i Then Separator = True
 
             'For Submenus (parents)
-            If TypeOf LC.Item Is RENVEVIABarSubItem Then
-                RENVEVIASub = CType(LC.Item, RENVEVIABarSubItem)
+            If TypeOf LC.Item Is AFTBarSubItem Then
+                RENVEVIASub = CType(LC.Item, AFTBarSubItem)
                 For Each FLC In RENVEVIASub.CommandLinks
                     i = CheckToolVisible(PrimaryWindow, FLC)
                     FLC.Visible = CBool(i)
@@ -179,8 +179,8 @@ Partial Module PrimaryWindowTools
             LC.Visible = CBool(i)
             If i Then Separator = True
 
-            If TypeOf LC.Item Is RENVEVIABarSubItem Then
-                RENVEVIASub = CType(LC.Item, RENVEVIABarSubItem)
+            If TypeOf LC.Item Is AFTBarSubItem Then
+                RENVEVIASub = CType(LC.Item, AFTBarSubItem)
                 For Each FLC In RENVEVIASub.CommandLinks
                     i = CheckToolVisible(PrimaryWindow, FLC)
                     FLC.Visible = CBool(i)
@@ -410,8 +410,8 @@ Partial Module PrimaryWindowTools
             If Not i > 0 Then LC.Item.Enabled = CBool(i)
 
             'For Submenus (parents)
-            If TypeOf LC.Item Is RENVEVIABarSubItem Then
-                RENVEVIASub = CType(LC.Item, RENVEVIABarSubItem)
+            If TypeOf LC.Item Is AFTBarSubItem Then
+                RENVEVIASub = CType(LC.Item, AFTBarSubItem)
                 For Each FLC In RENVEVIASub.CommandLinks
                     i = CheckToolEnable(PrimaryWindow, FLC)
                     If Not i > 0 Then FLC.Item.Enabled = CBool(i)

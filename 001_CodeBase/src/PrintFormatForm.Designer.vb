@@ -33,11 +33,11 @@
 	Public WithEvents BTN_SelectGeneral_None As System.Windows.Forms.Button
 	Public WithEvents BTN_SelectGeneral_Invert As System.Windows.Forms.Button
 	Public WithEvents BTN_SelectGeneral_All As System.Windows.Forms.Button
-	Public WithEvents LST_Special As RENVEVIACheckedListBox
+	Public WithEvents LST_Special As AFTCheckedListBox
 	Public WithEvents BTN_Cancel As System.Windows.Forms.Button
-	Public WithEvents LST_Junctions As RENVEVIACheckedListBox
-	Public WithEvents LST_Pipes As RENVEVIACheckedListBox
-	Public WithEvents LST_General As RENVEVIACheckedListBox
+	Public WithEvents LST_Junctions As AFTCheckedListBox
+	Public WithEvents LST_Pipes As AFTCheckedListBox
+	Public WithEvents LST_General As AFTCheckedListBox
 	Public WithEvents BTN_Font As System.Windows.Forms.Button
 	Public WithEvents LBL_Font As System.Windows.Forms.Label
 	Public WithEvents FRA_Font As System.Windows.Forms.GroupBox
@@ -75,11 +75,11 @@
         Me.BTN_SelectGeneral_None = New System.Windows.Forms.Button()
         Me.BTN_SelectGeneral_Invert = New System.Windows.Forms.Button()
         Me.BTN_SelectGeneral_All = New System.Windows.Forms.Button()
-        Me.LST_Special = New RENVEVIACheckedListBox()
+        Me.LST_Special = New AFTCheckedListBox()
         Me.BTN_Cancel = New System.Windows.Forms.Button()
-        Me.LST_Junctions = New RENVEVIACheckedListBox()
-        Me.LST_Pipes = New RENVEVIACheckedListBox()
-        Me.LST_General = New RENVEVIACheckedListBox()
+        Me.LST_Junctions = New AFTCheckedListBox()
+        Me.LST_Pipes = New AFTCheckedListBox()
+        Me.LST_General = New AFTCheckedListBox()
         Me.FRA_Font = New System.Windows.Forms.GroupBox()
         Me.LBL_Font = New System.Windows.Forms.Label()
         Me.BTN_Font = New System.Windows.Forms.Button()

@@ -136,7 +136,7 @@ Friend Class PrintFormatForm
 				If Err.Number Then
 					ReturnArg = "The following error occurred while saving to file:" & vbCrLf & vbCrLf
 					ReturnArg = ReturnArg & Space(6) & CMDialogErrorCheck(Err.Number)
-					MsgBox(ReturnArg, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+					MsgBox(ReturnArg, MsgBoxStyle.Exclamation, AFTAppName)
 					Exit Select
 				End If
 				
@@ -210,25 +210,25 @@ Friend Class PrintFormatForm
 		
 		
 		With LST_General
-			For Index = 0 To .RENVEVIAList.Count - 1
+			For Index = 0 To .AFTList.Count - 1
 				For Each var As String In pf.General.Keys
-                    If pf.General(var).Text = LST_General.RENVEVIAList(Index).Name Then
+                    If pf.General(var).Text = LST_General.AFTList(Index).Name Then
                         pf.General(var).Selected = .GetItemChecked(Index)
                     End If
                 Next
             Next
         End With
 		With LST_Pipes
-            For Index = 0 To .RENVEVIAList.Count - 1
+            For Index = 0 To .AFTList.Count - 1
                 For Each var As String In pf.Pipe.Keys
-                    If pf.Pipe(var).Text = LST_Pipes.RENVEVIAList(Index).Name Then pf.Pipe(var).Selected = .GetItemChecked(Index)
+                    If pf.Pipe(var).Text = LST_Pipes.AFTList(Index).Name Then pf.Pipe(var).Selected = .GetItemChecked(Index)
                 Next
             Next
         End With
 		With LST_Junctions
-            For Index = 0 To .RENVEVIAList.Count - 1
+            For Index = 0 To .AFTList.Count - 1
                 For Each var As String In pf.Junction.Keys
-                    If pf.Junction(var).Text = LST_Junctions.RENVEVIAList(Index).Name Then
+                    If pf.Junction(var).Text = LST_Junctions.AFTList(Index).Name Then
                         pf.Junction(var).Selected = .GetItemChecked(Index)
                         Exit For
                     End If
@@ -236,9 +236,9 @@ Friend Class PrintFormatForm
             Next
         End With
 		With LST_Special
-            For Index = 0 To .RENVEVIAList.Count - 1
+            For Index = 0 To .AFTList.Count - 1
                 For Each var As String In pf.Special.Keys
-                    If pf.Special(var).Text = LST_Special.RENVEVIAList(Index).Name Then pf.Special(var).Selected = .GetItemChecked(Index)
+                    If pf.Special(var).Text = LST_Special.AFTList(Index).Name Then pf.Special(var).Selected = .GetItemChecked(Index)
                 Next
             Next
         End With
@@ -289,7 +289,7 @@ Friend Class PrintFormatForm
 	End Sub
 	
 	''' <summary>
-	''' Only entries with Show set are listed, and the second argument to RENVEVIAListAdd is the
+	''' Only entries with Show set are listed, and the second argument to AFTListAdd is the
 	''' position among shown entries, not among all keys. Checks are applied after the whole list is
 	''' filled.
 	''' </summary>
@@ -327,7 +327,7 @@ Friend Class PrintFormatForm
 		For Each var In pf.General.Keys
 			If pf.General(var).Show Then
                 'Add text to list
-                LST_General.RENVEVIAListAdd(pf.General(var).Text, Index)
+                LST_General.AFTListAdd(pf.General(var).Text, Index)
                 'Enable selected switch
                 If pf.General(var).Selected Then SelectedIndecies.Add(Index)
                 'Increment index
@@ -350,7 +350,7 @@ Friend Class PrintFormatForm
 		For Each var In pf.Pipe.Keys
 			If pf.Pipe(var).Show Then
                 'Add text to list
-                LST_Pipes.RENVEVIAListAdd(pf.Pipe(var).Text, Index)
+                LST_Pipes.AFTListAdd(pf.Pipe(var).Text, Index)
                 'Enable selected switch
                 If pf.Pipe(var).Selected Then SelectedIndecies.Add(Index)
                 'Increment index
@@ -370,7 +370,7 @@ Friend Class PrintFormatForm
 		For Each var In pf.Junction.Keys
 			If pf.Junction(var).Show Then
                 'Add text to list
-                LST_Junctions.RENVEVIAListAdd(pf.Junction(var).Text, Index)
+                LST_Junctions.AFTListAdd(pf.Junction(var).Text, Index)
 				'Enable selected switch
                 If pf.Junction(var).Selected Then SelectedIndecies.Add(Index)
                 'Increment index
@@ -401,13 +401,13 @@ Friend Class PrintFormatForm
             With LST_Pipes
                 If .SelectedIndex >= 0 Then
                     If .GetItemChecked(.SelectedIndex) Then
-                        TempIndex = LST_Pipes.RENVEVIAListSelectedValue
+                        TempIndex = LST_Pipes.AFTListSelectedValue
                         I = -1
                         Select Case TempIndex
                             Case 1
-                                I = LST_Pipes.RENVEVIAListGetIndex(2)
+                                I = LST_Pipes.AFTListGetIndex(2)
                             Case 2
-                                I = LST_Pipes.RENVEVIAListGetIndex(1)
+                                I = LST_Pipes.AFTListGetIndex(1)
                         End Select
                         If I >= 0 Then .SetItemChecked(I, False)
                     End If

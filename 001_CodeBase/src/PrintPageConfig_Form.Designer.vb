@@ -25,12 +25,12 @@ Partial Class PrintPageConfig_Form
         Me.components = New System.ComponentModel.Container()
         Me.BottomPanel = New System.Windows.Forms.Panel()
         Me.btnBrowseImg = New System.Windows.Forms.Button()
-        Me.RenveviaPanel4 = New CodeBase.RENVEVIAPanel()
+        Me.RenveviaPanel4 = New CodeBase.AFTPanel()
         Me.btnResetOC = New System.Windows.Forms.Button()
         Me.Label8 = New System.Windows.Forms.Label()
         Me.txtMidText = New System.Windows.Forms.TextBox()
         Me.cmdFont = New System.Windows.Forms.Button()
-        Me.RenveviaPanel5 = New CodeBase.RENVEVIAPanel()
+        Me.RenveviaPanel5 = New CodeBase.AFTPanel()
         Me.BTNCopyFrom = New CodeBase.RENVEVIAButtonSplit()
         Me.cmCopyFrom = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.mnuCopyFromWorkspace = New System.Windows.Forms.ToolStripMenuItem()
@@ -54,12 +54,12 @@ Partial Class PrintPageConfig_Form
         Me.BTN_AppDefaults = New System.Windows.Forms.Button()
         Me.Button3 = New System.Windows.Forms.Button()
         Me.Button2 = New System.Windows.Forms.Button()
-        Me.RenveviaPanel2 = New CodeBase.RENVEVIAPanel()
+        Me.RenveviaPanel2 = New CodeBase.AFTPanel()
         Me.btnRemoveImage = New System.Windows.Forms.Button()
         Me.chkStretch = New System.Windows.Forms.CheckBox()
         Me.lblBoxHeight = New System.Windows.Forms.Label()
         Me.btnBrowse = New System.Windows.Forms.Button()
-        Me.cmbBoxPos = New CodeBase.RENVEVIAComboBox()
+        Me.cmbBoxPos = New CodeBase.AFTComboBox()
         Me.Label2 = New System.Windows.Forms.Label()
         Me.Label7 = New System.Windows.Forms.Label()
         Me.lblBH = New System.Windows.Forms.Label()
@@ -70,8 +70,8 @@ Partial Class PrintPageConfig_Form
         Me.tbLineWidth = New System.Windows.Forms.TrackBar()
         Me.cmdColor = New System.Windows.Forms.Button()
         Me.Label5 = New System.Windows.Forms.Label()
-        Me.cmbLineCount = New CodeBase.RENVEVIAComboBox()
-        Me.cmbDashStyle = New CodeBase.RENVEVIAComboBox()
+        Me.cmbLineCount = New CodeBase.AFTComboBox()
+        Me.cmbDashStyle = New CodeBase.AFTComboBox()
         Me.Label4 = New System.Windows.Forms.Label()
         Me.Label3 = New System.Windows.Forms.Label()
         Me.BottomPanel.SuspendLayout()
@@ -652,26 +652,26 @@ Partial Class PrintPageConfig_Form
     End Sub
 
     Friend WithEvents Label2 As System.Windows.Forms.Label
-    Friend WithEvents RenveviaPanel2 As RENVEVIAPanel
+    Friend WithEvents RenveviaPanel2 As AFTPanel
     Friend WithEvents cmdColor As System.Windows.Forms.Button
     Friend WithEvents Label5 As System.Windows.Forms.Label
-    Friend WithEvents cmbLineCount As RENVEVIAComboBox
-    Friend WithEvents cmbDashStyle As RENVEVIAComboBox
+    Friend WithEvents cmbLineCount As AFTComboBox
+    Friend WithEvents cmbDashStyle As AFTComboBox
     Friend WithEvents Label4 As System.Windows.Forms.Label
     Friend WithEvents Label3 As System.Windows.Forms.Label
     Friend WithEvents BottomPanel As Panel
-    Friend WithEvents RenveviaPanel5 As RENVEVIAPanel
+    Friend WithEvents RenveviaPanel5 As AFTPanel
     Friend WithEvents Button3 As Button
     Friend WithEvents Button2 As Button
     Friend WithEvents Label6 As Label
     Friend WithEvents lblLineWidth As Label
     Friend WithEvents tbLineWidth As TrackBar
-    Friend WithEvents cmbBoxPos As RENVEVIAComboBox
+    Friend WithEvents cmbBoxPos As AFTComboBox
     Friend WithEvents cmdFont As Button
     Friend WithEvents lblBH As Label
     Friend WithEvents lblBoxHeight As Label
     Friend WithEvents tbBoxHeight As TrackBar
-    Friend WithEvents RenveviaPanel4 As RENVEVIAPanel
+    Friend WithEvents RenveviaPanel4 As AFTPanel
     Friend WithEvents Label7 As Label
     Friend WithEvents txtImage As TextBox
     Friend WithEvents Label8 As Label

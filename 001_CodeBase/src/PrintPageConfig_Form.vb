@@ -32,20 +32,20 @@ Friend Class PrintPageConfig_Form
         ' The combos are bound and selected before Loaded is set, so their SelectedIndexChanged
         ' handlers leave config alone while the lists are rebuilt.
         cmbLineCount.BindEnum(GetType(Print_Form.LineCountEnum))
-        cmbLineCount.RENVEVIAListSetSelectedItem(CInt(config.LineCount), True)
+        cmbLineCount.AFTListSetSelectedItem(CInt(config.LineCount), True)
         cmbDashStyle.BindEnum(GetType(Drawing2D.DashStyle))
         ' Drops the final bound dash-style entry so it cannot be selected.
-        cmbDashStyle.RENVEVIAList.RemoveAt(cmbDashStyle.RENVEVIAList.Count - 1)
-        cmbDashStyle.RENVEVIAListSetSelectedItem(CInt(config.LineStyle), True)
+        cmbDashStyle.AFTList.RemoveAt(cmbDashStyle.AFTList.Count - 1)
+        cmbDashStyle.AFTListSetSelectedItem(CInt(config.LineStyle), True)
 
         cmbBoxPos.BindEnum(GetType(Print_Form.BoxPositionEnum))
-        cmbBoxPos.RENVEVIAListSetSelectedItem(CInt(config.BoxPosition), True)
+        cmbBoxPos.AFTListSetSelectedItem(CInt(config.BoxPosition), True)
 
         txtMidText.Text = config.BoxMiddleText
         ' Falls back to the output title. Because TextChanged is unguarded, this fallback is also
         ' stored in config.BoxMiddleText.
         If txtMidText.Text = "" Then txtMidText.Text = ComponentData.OutputData.Title
-        BTN_AppDefaults.Text = GlobalDeclarations.RENVEVIAAppName & " &Defaults"
+        BTN_AppDefaults.Text = GlobalDeclarations.AFTAppName & " &Defaults"
 
         ' Set before the trackbar values on purpose: their ValueChanged handlers then refresh
         ' lblBoxHeight and lblLineWidth. config.BoxHeight must be within 50..300 and LineWidth
@@ -177,7 +177,7 @@ Friend Class PrintPageConfig_Form
 
     Private Sub cmbDashStyle_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbDashStyle.SelectedIndexChanged
         If Loaded = False Then Return
-        config.LineStyle = CType(CType(cmbDashStyle.SelectedItem, RENVEVIAListItem).Value, Drawing2D.DashStyle)
+        config.LineStyle = CType(CType(cmbDashStyle.SelectedItem, AFTListItem).Value, Drawing2D.DashStyle)
         BottomPanel.Refresh()
         AlignButton()
     End Sub
@@ -192,7 +192,7 @@ Friend Class PrintPageConfig_Form
 
     Private Sub cmbLineCount_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbLineCount.SelectedIndexChanged
         If Loaded = False Then Return
-        config.LineCount = CType(CType(cmbLineCount.SelectedItem, RENVEVIAListItem).Value, Print_Form.LineCountEnum)
+        config.LineCount = CType(CType(cmbLineCount.SelectedItem, AFTListItem).Value, Print_Form.LineCountEnum)
         BottomPanel.Refresh()
         AlignButton()
     End Sub
@@ -209,7 +209,7 @@ Friend Class PrintPageConfig_Form
 
     Private Sub cmbBoxPos_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbBoxPos.SelectedIndexChanged
         If Loaded = False Then Return
-        config.BoxPosition = CType(CType(cmbBoxPos.SelectedItem, RENVEVIAListItem).Value, Print_Form.BoxPositionEnum)
+        config.BoxPosition = CType(CType(cmbBoxPos.SelectedItem, AFTListItem).Value, Print_Form.BoxPositionEnum)
         BottomPanel.Refresh()
         AlignButton()
     End Sub

@@ -20,8 +20,8 @@ Partial Class PrintRangeForm
 	Public ToolTip1 As System.Windows.Forms.ToolTip
 	Public WithEvents BTN_Cancel As System.Windows.Forms.Button
 	Public WithEvents BTN_OK As System.Windows.Forms.Button
-	Public WithEvents CMB_StopPage As RENVEVIAComboBox
-	Public WithEvents CMB_StartPage As RENVEVIAComboBox
+	Public WithEvents CMB_StopPage As AFTComboBox
+	Public WithEvents CMB_StartPage As AFTComboBox
 	Public WithEvents Label2 As System.Windows.Forms.Label
 	Public WithEvents Label1 As System.Windows.Forms.Label
 	'NOTE: The following procedure is required by the Windows Form Designer
@@ -32,8 +32,8 @@ Partial Class PrintRangeForm
 		Me.ToolTip1 = New System.Windows.Forms.ToolTip(components)
 		Me.BTN_Cancel = New System.Windows.Forms.Button
 		Me.BTN_OK = New System.Windows.Forms.Button
-		Me.CMB_StopPage = New CodeBase.RENVEVIAComboBox
-		Me.CMB_StartPage = New CodeBase.RENVEVIAComboBox
+		Me.CMB_StopPage = New CodeBase.AFTComboBox
+		Me.CMB_StartPage = New CodeBase.AFTComboBox
 		Me.Label2 = New System.Windows.Forms.Label
 		Me.Label1 = New System.Windows.Forms.Label
 		Me.SuspendLayout()

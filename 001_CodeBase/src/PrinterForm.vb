@@ -76,7 +76,7 @@ Partial Class PrinterForm
         CommonControls.SetFonts(Me)
         Dim rect As RectangleF = Diagram.Document.ComputeBounds
         With Me
-            .Text = RENVEVIAAppName & " Print Preview"
+            .Text = AFTAppName & " Print Preview"
             .Icon = FORMMDI.Icon
         End With
         C1PrintPreviewControl1.Dock = DockStyle.Fill
@@ -142,7 +142,7 @@ Partial Class PrinterForm
             Me.FitToPages(1, 1)
         Else
             If Diagram.RENVEVIAPageConfiguration.Filename = "" Then
-                MsgBox("You can save your document to PDF and other file formats.  Click the ""Save File"" Icon to choose your file name and document format.", MsgBoxStyle.OkOnly, RENVEVIAAppName)
+                MsgBox("You can save your document to PDF and other file formats.  Click the ""Save File"" Icon to choose your file name and document format.", MsgBoxStyle.OkOnly, AFTAppName)
             End If
         End If
         ' While a CurveFitConfigurationForm is open, the selection and page-limit controls are
@@ -218,9 +218,9 @@ Partial Class PrinterForm
         ' state before.
         Dim myEnum As Northwoods.Go.GoLayerCollectionObjectEnumerator = Me.Diagram.Document.GetEnumerator
         Do While myEnum.MoveNext
-            If TypeOf myEnum.Current Is RENVEVIADiagramPipe Or TypeOf myEnum.Current Is RENVEVIADiagramJunction Or TypeOf myEnum.Current Is RENVEVIADiagramLabel Then
+            If TypeOf myEnum.Current Is AFTDiagramPipe Or TypeOf myEnum.Current Is RENVEVIADiagramJunction Or TypeOf myEnum.Current Is RENVEVIADiagramLabel Then
                 Dim cselected As Boolean = False
-                If TypeOf myEnum.Current Is RENVEVIADiagramPipe Then cselected = CType(myEnum.Current, RENVEVIADiagramPipe).RENVEVIAPipe.Selected
+                If TypeOf myEnum.Current Is AFTDiagramPipe Then cselected = CType(myEnum.Current, AFTDiagramPipe).RENVEVIAPipe.Selected
                 If TypeOf myEnum.Current Is RENVEVIADiagramJunction Then cselected = CType(myEnum.Current, RENVEVIADiagramJunction).RENVEVIAJunction.Selected
                 If TypeOf myEnum.Current Is RENVEVIADiagramLabel Then
                     Try
@@ -290,7 +290,7 @@ Partial Class PrinterForm
     Dim CurrentZoomFactor As Single = 1.0!
     Dim LastRows As Integer = 3
     Dim LastCols As Integer = 3
-    Private Sub ZoomView(ByRef ComboZoom As RENVEVIAComboBox)
+    Private Sub ZoomView(ByRef ComboZoom As AFTComboBox)
         If Not loaded Then Exit Sub
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
         Dim ZoomFactor As Single

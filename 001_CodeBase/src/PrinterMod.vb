@@ -69,7 +69,7 @@ Module PrinterMod
                     Return True
                 Else
                     PrinterCancel.Visible = True
-                    PrinterCancel.ShowGenericMessage(RENVEVIAAppName, "Generating Page..." & PageNumber, True)
+                    PrinterCancel.ShowGenericMessage(AFTAppName, "Generating Page..." & PageNumber, True)
                     ownerForm.Refresh()
                 End If
             End If
@@ -654,8 +654,8 @@ Module PrinterMod
                 ' pipes among them get InvalidateViewsResetColor.
                 tilep4 = pgWS.Document.PickObjectsInRectangle(pgWS.ComputeDocumentBounds(), GoPickInRectangleStyle.AnyContained, Nothing, 10000)
                 For Each GO As GoObject In tilep4
-                    If TypeOf GO Is RENVEVIADiagramPipe Then
-                        With CType(GO, RENVEVIADiagramPipe)
+                    If TypeOf GO Is AFTDiagramPipe Then
+                        With CType(GO, AFTDiagramPipe)
                             .InvalidateViewsResetColor()
                         End With
                     End If
@@ -892,7 +892,7 @@ Module PrinterMod
     ''' are neither taken from nor saved to PrintPageConfigs. An empty list shows a message instead
     ''' of printing.
     ''' </summary>
-    Public Sub PrintText(ByVal locallist As RENVEVIAListBox)
+    Public Sub PrintText(ByVal locallist As AFTListBox)
         Dim PrintDoc As New PrinterForm
         Dim PrintDiag As New RENVEVIADiagram
         Dim results As String
@@ -914,7 +914,7 @@ Module PrinterMod
 
         Dim pi As New PrintInfo("", False, False, False, Nothing)
 
-        If locallist.RENVEVIAList.Count <> 0 Then
+        If locallist.AFTList.Count <> 0 Then
 
             Dim gt As GoText
             Dim t As String, t1 As String, t2 As String
@@ -923,9 +923,9 @@ Module PrinterMod
             gt = New GoText()
             longLength = False
             PrintDiag.Document.Add(gt)
-            For lItem = 0 To locallist.RENVEVIAList.Count - 1
+            For lItem = 0 To locallist.AFTList.Count - 1
 
-                t = locallist.RENVEVIAList(lItem).Name
+                t = locallist.AFTList(lItem).Name
                 ' Items longer than 160 characters are split once: the first 160 characters, then
                 ' the rest indented by five spaces and not split again. A 200-character item
                 ' prints as 160 characters followed by 5 + 40.
@@ -952,7 +952,7 @@ Module PrinterMod
         Else
 
             results = "There are no list items to print."
-            MsgBox(results, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+            MsgBox(results, MsgBoxStyle.Exclamation, AFTAppName)
 
         End If
 
@@ -1074,7 +1074,7 @@ Module PrinterMod
             Dim results As String
             results = "The following error occurred while exporting file:" & vbCrLf & vbCrLf
             results = results & Space(6) & CMDialogErrorCheck(Err.Number)
-            MsgBox(results, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+            MsgBox(results, MsgBoxStyle.Exclamation, AFTAppName)
         Else
             GetExportName = FORMMDI.CMDialogSave.FileName
         End If

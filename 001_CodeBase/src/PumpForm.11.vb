@@ -142,7 +142,7 @@ Partial Friend Class PumpForm
         If (Index = 5 Or Index = 6) And CHK_SubmergedPump.CheckState = System.Windows.Forms.CheckState.Checked Then
             ErrMsg = "Cannot have a controlled suction pressure or head on a submerged pump."
             System.Windows.Forms.Cursor.Current = Cursors.Default
-            MsgBox(ErrMsg, MsgBoxStyle.Exclamation + MsgBoxStyle.OKOnly, RENVEVIAAppName)
+            MsgBox(ErrMsg, MsgBoxStyle.Exclamation + MsgBoxStyle.OKOnly, AFTAppName)
             LocalSystemErr = True
         End If
 
@@ -290,7 +290,7 @@ Partial Friend Class PumpForm
                 If Not IsNumeric(.EditText) Then
                     msg = "Only real numbers are allowed."
                     msg = msg & " Please enter a new value."
-                    MsgBox(msg, MsgBoxStyle.OKOnly + MsgBoxStyle.Exclamation, RENVEVIAAppName)
+                    MsgBox(msg, MsgBoxStyle.OKOnly + MsgBoxStyle.Exclamation, AFTAppName)
                     eventArgs.Cancel = True
                     Exit Sub
                 End If

@@ -566,7 +566,7 @@ Partial Friend Class PumpForm
                     Next j
                 End If
 
-                .AddItem(CommonStrings.ToUpperRENVEVIA(JUNCTION.EfficiencyParameterText(TotalPowerType, 1)) & " CONSTANTS") : .set_RowData(.Rows - 1, 0)
+                .AddItem(CommonStrings.ToUpperAFT(JUNCTION.EfficiencyParameterText(TotalPowerType, 1)) & " CONSTANTS") : .set_RowData(.Rows - 1, 0)
 
                 With FormJctObj.JPump
                     If .CurrentConfig > 0 Then
@@ -617,7 +617,7 @@ Partial Friend Class PumpForm
             If IsAutomatedSizingUsedAny() Then
                 .ClearConstraints()
 
-                For Each item As RENVEVIAListItem In LST_Constraints.CheckedItems
+                For Each item As AFTListItem In LST_Constraints.CheckedItems
                     .AddConstraint(item.Name)
                 Next
             End If

@@ -420,7 +420,7 @@ Partial Friend Class PumpForm
         ' A negative index means no item applies, so the list is not read.
         If e.Index < 0 Then Exit Sub
 
-        DASetting = CType(LST_DesignAlerts.Items.Item(e.Index), RENVEVIAListItem).Value
+        DASetting = CType(LST_DesignAlerts.Items.Item(e.Index), AFTListItem).Value
         ' ItemCheck fires before the item's state changes, so the new state must come from
         ' e.NewValue rather than the list.
         Checked = e.NewValue

@@ -16,7 +16,7 @@ Partial Class PumpForm
     Public WithEvents OPT_HeatAddedType_PercentOfInefficiency As System.Windows.Forms.RadioButton
     Public WithEvents OPT_HeatAddedType_PercentOfIdeal As System.Windows.Forms.RadioButton
     Public WithEvents OPT_HeatAddedType_UserSpecified As System.Windows.Forms.RadioButton
-    Public WithEvents CMB_ThermalPercentageUnits As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_ThermalPercentageUnits As CodeBase.AFTComboBox
     Public WithEvents FRM_Thermal As System.Windows.Forms.GroupBox
     Public WithEvents _FRM_TabFolder_2 As System.Windows.Forms.Panel
     Public WithEvents TAB_Thermal As C1.Win.C1Command.C1DockingTabPage
@@ -27,7 +27,7 @@ Partial Class PumpForm
     Public WithEvents OPT_DeratingMethod_HIStandard As System.Windows.Forms.RadioButton
     Public WithEvents OPT_DeratingMethod_None As System.Windows.Forms.RadioButton
     Public WithEvents FRM_DeratingMethod As System.Windows.Forms.GroupBox
-    Public WithEvents CMB_DerateImpellerSizeUnits As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_DerateImpellerSizeUnits As CodeBase.AFTComboBox
     Public WithEvents TXT_DerateImpellerSize As System.Windows.Forms.TextBox
     Public WithEvents TXT_DeratePercentFines As System.Windows.Forms.TextBox
     Public WithEvents OPT_DeratingImpellerLink_LinkToPumpCurve As System.Windows.Forms.RadioButton
@@ -38,7 +38,7 @@ Partial Class PumpForm
     Public WithEvents FRM_DeratingData As System.Windows.Forms.GroupBox
     Public WithEvents _FRM_TabFolder_3 As System.Windows.Forms.Panel
     Public WithEvents TAB_DeRating As C1.Win.C1Command.C1DockingTabPage
-    Public WithEvents CMB_TorqueUnits As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_TorqueUnits As CodeBase.AFTComboBox
     Public WithEvents OPT_AbsoluteTransient_Relative As System.Windows.Forms.RadioButton
     Public WithEvents OPT_AbsoluteTransient_Absolute As System.Windows.Forms.RadioButton
     Public WithEvents BTN_EditTransGrid_FirstTransient As System.Windows.Forms.Button

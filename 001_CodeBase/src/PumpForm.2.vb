@@ -43,7 +43,7 @@ Partial Friend Class PumpForm
     Public WithEvents TIM_ButtonFlash As System.Windows.Forms.Timer
     Public WithEvents TXT_NPSHRefElevation As System.Windows.Forms.TextBox
     Public WithEvents TXT_Elevation As System.Windows.Forms.TextBox
-    Public WithEvents CMB_ElevationUnits As RENVEVIAComboBox
+    Public WithEvents CMB_ElevationUnits As AFTComboBox
     Public WithEvents TXT_ElevationOut As System.Windows.Forms.TextBox
     Public WithEvents CHK_ElevationSame As System.Windows.Forms.CheckBox
     Public WithEvents LBL_NPSHElevation As System.Windows.Forms.Label
@@ -59,7 +59,7 @@ Partial Friend Class PumpForm
     Public WithEvents CHK_PreventBackRotation As System.Windows.Forms.CheckBox
     Public WithEvents CHK_SubmergedPump As System.Windows.Forms.CheckBox
     Public WithEvents TXT_SubmergedPressure As System.Windows.Forms.TextBox
-    Public WithEvents CMB_SubmergedPressureUnits As RENVEVIAComboBox
+    Public WithEvents CMB_SubmergedPressureUnits As AFTComboBox
     Public WithEvents OPT_SubmergedPressureType_Head As System.Windows.Forms.RadioButton
     Public WithEvents OPT_SubmergedPressureType_Pressure As System.Windows.Forms.RadioButton
     Public WithEvents LBL_SubmergedPressure As System.Windows.Forms.Label
@@ -73,8 +73,8 @@ Partial Friend Class PumpForm
     Public WithEvents OPT_Type_PumpCurve As System.Windows.Forms.RadioButton
     Public WithEvents OPT_Type_VolumetricFlowFixed As System.Windows.Forms.RadioButton
     Public WithEvents OPT_Type_MassFlowFixed As System.Windows.Forms.RadioButton
-    Public WithEvents CMB_PumpConfig_RPM As RENVEVIAComboBox
-    Public WithEvents CMB_PumpConfig_Impeller As RENVEVIAComboBox
+    Public WithEvents CMB_PumpConfig_RPM As AFTComboBox
+    Public WithEvents CMB_PumpConfig_Impeller As AFTComboBox
     Public WithEvents LBL_ConfigName As System.Windows.Forms.Label
     Public WithEvents LBL_ConfigNameHeader As System.Windows.Forms.Label
     Public WithEvents LBL_ImpellerDia As System.Windows.Forms.Label

@@ -12,14 +12,14 @@ Partial Class PumpForm
     Public WithEvents OPT_StartTransient_Single As System.Windows.Forms.RadioButton
     Public WithEvents OPT_StartTransient_Time As System.Windows.Forms.RadioButton
     Public WithEvents OPT_StartTransient_DualCyclic As System.Windows.Forms.RadioButton
-    Public WithEvents CMB_EventOperator_FirstEvent As RENVEVIAComboBox
-    Public WithEvents CMB_EventSecondObject_FirstEvent As RENVEVIAComboBox
-    Public WithEvents CMB_EventSecondLocation_FirstEvent As RENVEVIAComboBox
-    Public WithEvents CMB_EventFirstObject_FirstEvent As RENVEVIAComboBox
-    Public WithEvents CMB_EventFirstLocation_FirstEvent As RENVEVIAComboBox
+    Public WithEvents CMB_EventOperator_FirstEvent As AFTComboBox
+    Public WithEvents CMB_EventSecondObject_FirstEvent As AFTComboBox
+    Public WithEvents CMB_EventSecondLocation_FirstEvent As AFTComboBox
+    Public WithEvents CMB_EventFirstObject_FirstEvent As AFTComboBox
+    Public WithEvents CMB_EventFirstLocation_FirstEvent As AFTComboBox
     Public WithEvents TXT_EventValue_FirstEvent As System.Windows.Forms.TextBox
-    Public WithEvents CMB_EventValueUnits_FirstEvent As RENVEVIAComboBox
-    Public WithEvents CMB_EventParameter_FirstEvent As RENVEVIAComboBox
+    Public WithEvents CMB_EventValueUnits_FirstEvent As AFTComboBox
+    Public WithEvents CMB_EventParameter_FirstEvent As AFTComboBox
     Public WithEvents LBL_Operator_FirstEvent As System.Windows.Forms.Label
     Public WithEvents LBL_EventSecondObject_FirstEvent As System.Windows.Forms.Label
     Public WithEvents LBL_EventFirstObject_FirstEvent As System.Windows.Forms.Label
@@ -27,14 +27,14 @@ Partial Class PumpForm
     Public WithEvents LBL_EventParameter_FirstEvent As System.Windows.Forms.Label
     Public WithEvents FRM_EventTab_FirstEvent As System.Windows.Forms.Panel
     Public WithEvents TAB_Event_FirstEvent As C1.Win.C1Command.C1DockingTabPage
-    Public WithEvents CMB_EventParameter_SecondEvent As RENVEVIAComboBox
-    Public WithEvents CMB_EventValueUnits_SecondEvent As RENVEVIAComboBox
+    Public WithEvents CMB_EventParameter_SecondEvent As AFTComboBox
+    Public WithEvents CMB_EventValueUnits_SecondEvent As AFTComboBox
     Public WithEvents TXT_EventValue_SecondEvent As System.Windows.Forms.TextBox
-    Public WithEvents CMB_EventFirstLocation_SecondEvent As RENVEVIAComboBox
-    Public WithEvents CMB_EventFirstObject_SecondEvent As RENVEVIAComboBox
-    Public WithEvents CMB_EventSecondLocation_SecondEvent As RENVEVIAComboBox
-    Public WithEvents CMB_EventSecondObject_SecondEvent As RENVEVIAComboBox
-    Public WithEvents CMB_EventOperator_SecondEvent As RENVEVIAComboBox
+    Public WithEvents CMB_EventFirstLocation_SecondEvent As AFTComboBox
+    Public WithEvents CMB_EventFirstObject_SecondEvent As AFTComboBox
+    Public WithEvents CMB_EventSecondLocation_SecondEvent As AFTComboBox
+    Public WithEvents CMB_EventSecondObject_SecondEvent As AFTComboBox
+    Public WithEvents CMB_EventOperator_SecondEvent As AFTComboBox
     Public WithEvents LBL_EventParameter_SecondEvent As System.Windows.Forms.Label
     Public WithEvents LBL_EventValue_SecondEvent As System.Windows.Forms.Label
     Public WithEvents LBL_EventFirstObject_SecondEvent As System.Windows.Forms.Label
@@ -44,9 +44,9 @@ Partial Class PumpForm
     Public WithEvents TAB_Event_SecondEvent As C1.Win.C1Command.C1DockingTabPage
     Public WithEvents TXT_SynchronousSpeed As System.Windows.Forms.TextBox
     Public WithEvents TXT_Inertia As System.Windows.Forms.TextBox
-    Public WithEvents CMB_InertiaUnits As RENVEVIAComboBox
+    Public WithEvents CMB_InertiaUnits As AFTComboBox
     Public WithEvents TXT_NumAngleIncr As System.Windows.Forms.TextBox
-    Public WithEvents CMB_FourQuadDataSource As RENVEVIAComboBox
+    Public WithEvents CMB_FourQuadDataSource As AFTComboBox
     Public WithEvents OPT_AngleType_A As System.Windows.Forms.RadioButton
     Public WithEvents OPT_AngleType_B As System.Windows.Forms.RadioButton
     Public WithEvents IMG_AngleTypeDisabled_TypeB As System.Windows.Forms.PictureBox

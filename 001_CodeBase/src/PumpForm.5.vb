@@ -24,7 +24,7 @@ Partial Friend Class PumpForm
     Public WithEvents PIC_Compare4QuadImage_SecondTab As System.Windows.Forms.PictureBox
     Public WithEvents BTN_Compare4Quad_SecondTab As System.Windows.Forms.Button
     Public WithEvents TXT_SubmergedTemperature As System.Windows.Forms.TextBox
-    Public WithEvents CMB_SubmergedTemperatureUnits As RENVEVIAComboBox
+    Public WithEvents CMB_SubmergedTemperatureUnits As AFTComboBox
     Public WithEvents LBL_SubmergedTemperature As System.Windows.Forms.Label
     Public WithEvents _FRM_DesignAlerts As System.Windows.Forms.Panel
     Public WithEvents Label3 As System.Windows.Forms.Label
@@ -32,23 +32,23 @@ Partial Friend Class PumpForm
     Public WithEvents BTN_DAAll As System.Windows.Forms.Button
     Public WithEvents BTN_DANone As System.Windows.Forms.Button
     Public WithEvents BTN_DAManager As System.Windows.Forms.Button
-    Public WithEvents LST_DesignAlerts As RENVEVIACheckedListBox
+    Public WithEvents LST_DesignAlerts As AFTCheckedListBox
     Public WithEvents OPT_Type_FixedCompressionRatio As System.Windows.Forms.RadioButton
     Public WithEvents LBL_MinSpeed As System.Windows.Forms.Label
     Public WithEvents TXT_MinSpeed As System.Windows.Forms.TextBox
     Public WithEvents FRM_PipingGroup As System.Windows.Forms.GroupBox
-    Public WithEvents CMB_PipingGroup As RENVEVIAComboBox
+    Public WithEvents CMB_PipingGroup As AFTComboBox
     ''' <summary>
     ''' These members hand shared junction-editing code the form's own controls, so its reads and
     ''' writes act on the live dialog. Where this form has no matching control, a new control that
     ''' sits on no form is returned instead.
     ''' </summary>
-    Public ReadOnly Property cCMB_CustomList() As RENVEVIAComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_CustomList
+    Public ReadOnly Property cCMB_CustomList() As AFTComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_CustomList
         Get
             Return CMB_CustomList
         End Get
     End Property
-    Public ReadOnly Property cCMB_Name() As RENVEVIAComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_Name
+    Public ReadOnly Property cCMB_Name() As AFTComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_Name
         Get
             Return CMB_Name
         End Get
@@ -112,22 +112,22 @@ Partial Friend Class PumpForm
             Return CHK_ElevationSame
         End Get
     End Property
-    Public ReadOnly Property cCMB_ElevationUnits() As RENVEVIAComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_ElevationUnits
+    Public ReadOnly Property cCMB_ElevationUnits() As AFTComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_ElevationUnits
         Get
             Return CMB_ElevationUnits
         End Get
     End Property
-    Public ReadOnly Property cCMB_IconSize() As RENVEVIAComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_IconSize
+    Public ReadOnly Property cCMB_IconSize() As AFTComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_IconSize
         Get
             Return CMB_IconSize
         End Get
     End Property
-    Public ReadOnly Property cCMB_InitialPressureUnits() As RENVEVIAComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_InitialPressureUnits
+    Public ReadOnly Property cCMB_InitialPressureUnits() As AFTComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_InitialPressureUnits
         Get
             Return CMB_InitialPressureUnits
         End Get
     End Property
-    Public ReadOnly Property cCMB_InitialTemperatureUnits() As RENVEVIAComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_InitialTemperatureUnits
+    Public ReadOnly Property cCMB_InitialTemperatureUnits() As AFTComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_InitialTemperatureUnits
         Get
             Return CMB_InitialTemperatureUnits
         End Get
@@ -254,9 +254,9 @@ Partial Friend Class PumpForm
     ''' This member and the three base-area members after it each return a new, empty control that
     ''' is on no form. Values written through them are never kept, and each read starts blank.
     ''' </summary>
-    Public ReadOnly Property cCMB_BaseAreaType() As RENVEVIAComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_BaseAreaType
+    Public ReadOnly Property cCMB_BaseAreaType() As AFTComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_BaseAreaType
         Get
-            Return New RENVEVIAComboBox
+            Return New AFTComboBox
         End Get
     End Property
     Public ReadOnly Property cTXT_UserBaseArea() As System.Windows.Forms.TextBox Implements JUNCTION.iCommonJunctionForm.cTXT_UserBaseArea
@@ -264,9 +264,9 @@ Partial Friend Class PumpForm
             Return New System.Windows.Forms.TextBox
         End Get
     End Property
-    Public ReadOnly Property cCMB_UserBaseAreaUnits() As RENVEVIAComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_UserBaseAreaUnits
+    Public ReadOnly Property cCMB_UserBaseAreaUnits() As AFTComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_UserBaseAreaUnits
         Get
-            Return New RENVEVIAComboBox
+            Return New AFTComboBox
         End Get
     End Property
     Public ReadOnly Property cTXT_BaseArea() As System.Windows.Forms.TextBox Implements JUNCTION.iCommonJunctionForm.cTXT_BaseArea

@@ -68,11 +68,11 @@ Partial Friend Class PumpForm
             cGRD_Constants = GRD_Constants
         End Get
     End Property
-    Public ReadOnly Property cCMB_TransientModel() As RENVEVIAComboBox Implements iCommonJunctionTransientform.cCMB_TransientModel
+    Public ReadOnly Property cCMB_TransientModel() As AFTComboBox Implements iCommonJunctionTransientform.cCMB_TransientModel
         Get
             ' Each read returns a new, empty combo box, so shared code finds no items and no
             ' selection here.
-            Dim dummyCombo As New RENVEVIAComboBox()
+            Dim dummyCombo As New AFTComboBox()
             Return dummyCombo
         End Get
     End Property
@@ -149,12 +149,12 @@ Partial Friend Class PumpForm
             cLBL_EventSecondObject_FirstEvent = LBL_EventSecondObject_FirstEvent
         End Get
     End Property
-    Public ReadOnly Property cCMB_EventParameter_FirstEvent() As RENVEVIAComboBox Implements iCommonJunctionTransientform.cCMB_EventParameter_FirstEvent
+    Public ReadOnly Property cCMB_EventParameter_FirstEvent() As AFTComboBox Implements iCommonJunctionTransientform.cCMB_EventParameter_FirstEvent
         Get
             cCMB_EventParameter_FirstEvent = CMB_EventParameter_FirstEvent
         End Get
     End Property
-    Public ReadOnly Property cCMB_EventOperator_FirstEvent() As RENVEVIAComboBox Implements iCommonJunctionTransientform.cCMB_EventOperator_FirstEvent
+    Public ReadOnly Property cCMB_EventOperator_FirstEvent() As AFTComboBox Implements iCommonJunctionTransientform.cCMB_EventOperator_FirstEvent
         Get
             cCMB_EventOperator_FirstEvent = CMB_EventOperator_FirstEvent
         End Get
@@ -164,27 +164,27 @@ Partial Friend Class PumpForm
             cTXT_EventValue_FirstEvent = TXT_EventValue_FirstEvent
         End Get
     End Property
-    Public ReadOnly Property cCMB_EventValueUnits_FirstEvent() As RENVEVIAComboBox Implements iCommonJunctionTransientform.cCMB_EventValueUnits_FirstEvent
+    Public ReadOnly Property cCMB_EventValueUnits_FirstEvent() As AFTComboBox Implements iCommonJunctionTransientform.cCMB_EventValueUnits_FirstEvent
         Get
             cCMB_EventValueUnits_FirstEvent = CMB_EventValueUnits_FirstEvent
         End Get
     End Property
-    Public ReadOnly Property cCMB_EventFirstObject_FirstEvent() As RENVEVIAComboBox Implements iCommonJunctionTransientform.cCMB_EventFirstObject_FirstEvent
+    Public ReadOnly Property cCMB_EventFirstObject_FirstEvent() As AFTComboBox Implements iCommonJunctionTransientform.cCMB_EventFirstObject_FirstEvent
         Get
             cCMB_EventFirstObject_FirstEvent = CMB_EventFirstObject_FirstEvent
         End Get
     End Property
-    Public ReadOnly Property cCMB_EventFirstLocation_FirstEvent() As RENVEVIAComboBox Implements iCommonJunctionTransientform.cCMB_EventFirstLocation_FirstEvent
+    Public ReadOnly Property cCMB_EventFirstLocation_FirstEvent() As AFTComboBox Implements iCommonJunctionTransientform.cCMB_EventFirstLocation_FirstEvent
         Get
             cCMB_EventFirstLocation_FirstEvent = CMB_EventFirstLocation_FirstEvent
         End Get
     End Property
-    Public ReadOnly Property cCMB_EventSecondObject_FirstEvent() As RENVEVIAComboBox Implements iCommonJunctionTransientform.cCMB_EventSecondObject_FirstEvent
+    Public ReadOnly Property cCMB_EventSecondObject_FirstEvent() As AFTComboBox Implements iCommonJunctionTransientform.cCMB_EventSecondObject_FirstEvent
         Get
             cCMB_EventSecondObject_FirstEvent = CMB_EventSecondObject_FirstEvent
         End Get
     End Property
-    Public ReadOnly Property cCMB_EventSecondLocation_FirstEvent() As RENVEVIAComboBox Implements iCommonJunctionTransientform.cCMB_EventSecondLocation_FirstEvent
+    Public ReadOnly Property cCMB_EventSecondLocation_FirstEvent() As AFTComboBox Implements iCommonJunctionTransientform.cCMB_EventSecondLocation_FirstEvent
         Get
             cCMB_EventSecondLocation_FirstEvent = CMB_EventSecondLocation_FirstEvent
         End Get
@@ -224,12 +224,12 @@ Partial Friend Class PumpForm
             cLBL_EventSecondObject_SecondEvent = LBL_EventSecondObject_SecondEvent
         End Get
     End Property
-    Public ReadOnly Property cCMB_EventParameter_SecondEvent() As RENVEVIAComboBox Implements iCommonJunctionTransientform.cCMB_EventParameter_SecondEvent
+    Public ReadOnly Property cCMB_EventParameter_SecondEvent() As AFTComboBox Implements iCommonJunctionTransientform.cCMB_EventParameter_SecondEvent
         Get
             cCMB_EventParameter_SecondEvent = CMB_EventParameter_SecondEvent
         End Get
     End Property
-    Public ReadOnly Property cCMB_EventOperator_SecondEvent() As RENVEVIAComboBox Implements iCommonJunctionTransientform.cCMB_EventOperator_SecondEvent
+    Public ReadOnly Property cCMB_EventOperator_SecondEvent() As AFTComboBox Implements iCommonJunctionTransientform.cCMB_EventOperator_SecondEvent
         Get
             cCMB_EventOperator_SecondEvent = CMB_EventOperator_SecondEvent
         End Get
@@ -239,27 +239,27 @@ Partial Friend Class PumpForm
             cTXT_EventValue_SecondEvent = TXT_EventValue_SecondEvent
         End Get
     End Property
-    Public ReadOnly Property cCMB_EventValueUnits_SecondEvent() As RENVEVIAComboBox Implements iCommonJunctionTransientform.cCMB_EventValueUnits_SecondEvent
+    Public ReadOnly Property cCMB_EventValueUnits_SecondEvent() As AFTComboBox Implements iCommonJunctionTransientform.cCMB_EventValueUnits_SecondEvent
         Get
             cCMB_EventValueUnits_SecondEvent = CMB_EventValueUnits_SecondEvent
         End Get
     End Property
-    Public ReadOnly Property cCMB_EventFirstObject_SecondEvent() As RENVEVIAComboBox Implements iCommonJunctionTransientform.cCMB_EventFirstObject_SecondEvent
+    Public ReadOnly Property cCMB_EventFirstObject_SecondEvent() As AFTComboBox Implements iCommonJunctionTransientform.cCMB_EventFirstObject_SecondEvent
         Get
             cCMB_EventFirstObject_SecondEvent = CMB_EventFirstObject_SecondEvent
         End Get
     End Property
-    Public ReadOnly Property cCMB_EventFirstLocation_SecondEvent() As RENVEVIAComboBox Implements iCommonJunctionTransientform.cCMB_EventFirstLocation_SecondEvent
+    Public ReadOnly Property cCMB_EventFirstLocation_SecondEvent() As AFTComboBox Implements iCommonJunctionTransientform.cCMB_EventFirstLocation_SecondEvent
         Get
             cCMB_EventFirstLocation_SecondEvent = CMB_EventFirstLocation_SecondEvent
         End Get
     End Property
-    Public ReadOnly Property cCMB_EventSecondObject_SecondEvent() As RENVEVIAComboBox Implements iCommonJunctionTransientform.cCMB_EventSecondObject_SecondEvent
+    Public ReadOnly Property cCMB_EventSecondObject_SecondEvent() As AFTComboBox Implements iCommonJunctionTransientform.cCMB_EventSecondObject_SecondEvent
         Get
             cCMB_EventSecondObject_SecondEvent = CMB_EventSecondObject_SecondEvent
         End Get
     End Property
-    Public ReadOnly Property cCMB_EventSecondLocation_SecondEvent() As RENVEVIAComboBox Implements iCommonJunctionTransientform.cCMB_EventSecondLocation_SecondEvent
+    Public ReadOnly Property cCMB_EventSecondLocation_SecondEvent() As AFTComboBox Implements iCommonJunctionTransientform.cCMB_EventSecondLocation_SecondEvent
         Get
             cCMB_EventSecondLocation_SecondEvent = CMB_EventSecondLocation_SecondEvent
         End Get
@@ -661,7 +661,7 @@ Partial Friend Class PumpForm
 		End If
 
 
-		SetTabStopsInRENVEVIAListBox(LST_CostsInfo, New Integer() {65})
+		SetTabStopsInAFTListBox(LST_CostsInfo, New Integer() {65})
 
 		'
 		' pretty things up by defaulting to column background and grid lines

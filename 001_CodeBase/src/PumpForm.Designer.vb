@@ -25,19 +25,19 @@ Partial Class PumpForm
 	Public WithEvents FRM_CompressionThermodynamics As System.Windows.Forms.GroupBox
 	Public WithEvents OPT_DeltaPressureType_Head As System.Windows.Forms.RadioButton
 	Public WithEvents OPT_DeltaPressureType_Pressure As System.Windows.Forms.RadioButton
-	Public WithEvents CMB_CloseVelocityUnits As RENVEVIAComboBox
+	Public WithEvents CMB_CloseVelocityUnits As AFTComboBox
 	Public WithEvents TXT_CloseVelocity As System.Windows.Forms.TextBox
 	Public WithEvents TXT_DeltaPressure As System.Windows.Forms.TextBox
-	Public WithEvents CMB_DeltaPressureUnits As RENVEVIAComboBox
+	Public WithEvents CMB_DeltaPressureUnits As AFTComboBox
 	Public WithEvents LBL_CloseVelocity As System.Windows.Forms.Label
 	Public WithEvents LBL_DeltaPressure As System.Windows.Forms.Label
 	Public WithEvents FRM_CloseVelocity As System.Windows.Forms.GroupBox
-	Public WithEvents CMB_FlowTypeSlurry As RENVEVIAComboBox
+	Public WithEvents CMB_FlowTypeSlurry As AFTComboBox
 	Public WithEvents TXT_NominalNPSH As System.Windows.Forms.TextBox
-	Public WithEvents CMB_NominalNPSHUnits As RENVEVIAComboBox
+	Public WithEvents CMB_NominalNPSHUnits As AFTComboBox
 	Public WithEvents TXT_NominalEfficiency As System.Windows.Forms.TextBox
-	Public WithEvents CMB_NominalEfficiencyUnits As RENVEVIAComboBox
-	Public WithEvents CMB_FlowPressureUnits As RENVEVIAComboBox
+	Public WithEvents CMB_NominalEfficiencyUnits As AFTComboBox
+	Public WithEvents CMB_FlowPressureUnits As AFTComboBox
 	Public WithEvents TXT_AssignedFlowPressure As System.Windows.Forms.TextBox
 	Public WithEvents LBL_NominalNPSHOption As System.Windows.Forms.Label
 	Public WithEvents LBL_NominalEfficiencyOption As System.Windows.Forms.Label
@@ -45,7 +45,7 @@ Partial Class PumpForm
 	Public WithEvents LBL_NominalEfficiency As System.Windows.Forms.Label
 	Public WithEvents LBL_AssignedFlowPressure As System.Windows.Forms.Label
 	Public WithEvents FRM_AssignedFlowPressure As System.Windows.Forms.GroupBox
-	Public WithEvents CMB_DensityUnits As RENVEVIAComboBox
+	Public WithEvents CMB_DensityUnits As AFTComboBox
 	Public WithEvents TXT_Density As System.Windows.Forms.TextBox
 	Public WithEvents LBL_Density As System.Windows.Forms.Label
 	Public WithEvents FRM_Density As System.Windows.Forms.GroupBox
@@ -53,7 +53,7 @@ Partial Class PumpForm
 	Public WithEvents TAB_PumpModel As C1.Win.C1Command.C1DockingTabPage
 	Public WithEvents OPT_Speed_Variable As System.Windows.Forms.RadioButton
 	Public WithEvents OPT_Speed_Fixed As System.Windows.Forms.RadioButton
-	Public WithEvents CMB_ControlFlowTypeSlurry As RENVEVIAComboBox
+	Public WithEvents CMB_ControlFlowTypeSlurry As AFTComboBox
 	Public WithEvents OPT_ControlExceed_BelowSetting As System.Windows.Forms.RadioButton
 	Public WithEvents OPT_ControlExceed_ExceedsSetting As System.Windows.Forms.RadioButton
 	Public WithEvents OPT_ControlExceed_Always As System.Windows.Forms.RadioButton
@@ -64,7 +64,7 @@ Partial Class PumpForm
 	Public WithEvents OPT_StagnationControl_Static As System.Windows.Forms.RadioButton
 	Public WithEvents OPT_StagnationControl_Stagnation As System.Windows.Forms.RadioButton
 	Public WithEvents FRM_StagnationControl As System.Windows.Forms.GroupBox
-	Public WithEvents CMB_ControlSetpointUnits As RENVEVIAComboBox
+	Public WithEvents CMB_ControlSetpointUnits As AFTComboBox
 	Public WithEvents TXT_ControlSetpoint As System.Windows.Forms.TextBox
 #End Region
 End Class

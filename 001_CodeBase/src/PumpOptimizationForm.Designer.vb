@@ -38,9 +38,9 @@ Partial Class PumpOptimizationForm
         Me.BTN_SelectPump = New System.Windows.Forms.Button()
         Me.LBL_PumpsCurrentlyInList = New System.Windows.Forms.Label()
         Me.LBL_AvailablePumpsInModel = New System.Windows.Forms.Label()
-        Me.LST_PumpListPumps = New CodeBase.RENVEVIAListBox
-        Me.LST_AvailablePumps = New CodeBase.RENVEVIAListBox
-        Me.LST_PumpLists = New CodeBase.RENVEVIAListBox
+        Me.LST_PumpListPumps = New CodeBase.AFTListBox
+        Me.LST_AvailablePumps = New CodeBase.AFTListBox
+        Me.LST_PumpLists = New CodeBase.AFTListBox
         Me.TAB_ConstraintSets = New C1.Win.C1Command.C1DockingTabPage()
         Me.OPT_ShowConstraintParams_Selected = New System.Windows.Forms.RadioButton()
         Me.OPT_ShowConstraintParams_All = New System.Windows.Forms.RadioButton()
@@ -48,7 +48,7 @@ Partial Class PumpOptimizationForm
         Me.BTN_CreateConstraintSet = New System.Windows.Forms.Button()
         Me.GRD_ConstraintParams = New C1.Win.C1FlexGrid.Classic.C1FlexGridClassic()
         Me.LBL_ConstraintSets = New System.Windows.Forms.Label()
-        Me.LST_ConstraintDataSets = New CodeBase.RENVEVIAListBox
+        Me.LST_ConstraintDataSets = New CodeBase.AFTListBox
         Me.mEditConstraint = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.mDeleteSet = New System.Windows.Forms.ToolStripMenuItem()
         Me.mRenameSet = New System.Windows.Forms.ToolStripMenuItem()
@@ -479,9 +479,9 @@ Partial Class PumpOptimizationForm
     Friend WithEvents BTN_SelectPump As System.Windows.Forms.Button
     Friend WithEvents LBL_PumpsCurrentlyInList As System.Windows.Forms.Label
     Friend WithEvents LBL_AvailablePumpsInModel As System.Windows.Forms.Label
-    Friend WithEvents LST_PumpListPumps As RENVEVIAListBox
-    Friend WithEvents LST_AvailablePumps As RENVEVIAListBox
-    Friend WithEvents LST_PumpLists As RENVEVIAListBox
+    Friend WithEvents LST_PumpListPumps As AFTListBox
+    Friend WithEvents LST_AvailablePumps As AFTListBox
+    Friend WithEvents LST_PumpLists As AFTListBox
     Friend WithEvents TAB_ConstraintSets As C1.Win.C1Command.C1DockingTabPage
     Public WithEvents OPT_ShowConstraintParams_Selected As System.Windows.Forms.RadioButton
     Public WithEvents OPT_ShowConstraintParams_All As System.Windows.Forms.RadioButton
@@ -489,7 +489,7 @@ Partial Class PumpOptimizationForm
     Friend WithEvents BTN_CreateConstraintSet As System.Windows.Forms.Button
     Public WithEvents GRD_ConstraintParams As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
     Friend WithEvents LBL_ConstraintSets As System.Windows.Forms.Label
-    Friend WithEvents LST_ConstraintDataSets As RENVEVIAListBox
+    Friend WithEvents LST_ConstraintDataSets As AFTListBox
     Friend WithEvents mEditConstraint As System.Windows.Forms.ContextMenuStrip
     Friend WithEvents mDeleteSet As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mRenameSet As System.Windows.Forms.ToolStripMenuItem

@@ -107,7 +107,7 @@ Friend Class PumpOptimizationForm
                 For i = 1 To JctPump(j).JPump.NumConstraints
                     ' Pumps refer to a constraint set by its name, not by its index, so matching
                     ' is done on the selected name text.
-                    If .ConstraintName(i) = LST_ConstraintDataSets.RENVEVIAListSelectedNameText Then
+                    If .ConstraintName(i) = LST_ConstraintDataSets.AFTListSelectedNameText Then
                         cnt = cnt + 1
                         ' The array is 1-based: element 0 is never filled, and names occupy 1 to
                         ' cnt, matching the count passed to ShowOKCancelWithArray.
@@ -126,7 +126,7 @@ Friend Class PumpOptimizationForm
                 .Text = "Delete Pump Constraint Set"
                 .LBL_Header.Text = "Pump Constraint Set Info:"
                 .LBL_Question.Text = "Are you sure you want to delete the pump constraint set: " _
-                                     & LST_ConstraintDataSets.RENVEVIAListSelectedNameText() & "?"
+                                     & LST_ConstraintDataSets.AFTListSelectedNameText() & "?"
                 If cnt > 0 Then
                     With .LST_Info
                         If cnt = 1 Then
@@ -134,11 +134,11 @@ Friend Class PumpOptimizationForm
                         Else
                             aMessage = "This pump constraint set is being used by " & cnt & " pumps."
                         End If
-                        .RENVEVIAListAdd(aMessage)
+                        .AFTListAdd(aMessage)
 
-                        .RENVEVIAListAdd("If you delete this pump constraint set, " &
+                        .AFTListAdd("If you delete this pump constraint set, " &
                                     "the pumps listed below will lose their constraint data.")
-                        .RENVEVIAListAdd("")
+                        .AFTListAdd("")
                     End With
                     .ShowOKCancelWithArray(aName, cnt, False)
                 Else
@@ -158,7 +158,7 @@ Friend Class PumpOptimizationForm
                 For j = 1 To NumberOfComponentTypes(17)
                     With JctPump(j).JPump
                         For i = 1 To .NumConstraints
-                            If .ConstraintName(i) = LST_ConstraintDataSets.RENVEVIAListSelectedNameText Then
+                            If .ConstraintName(i) = LST_ConstraintDataSets.AFTListSelectedNameText Then
                                 .DeleteConstraint(i)
                                 anFlag = JctPump(j).IsJctDefined(False, True)
                             End If
@@ -170,7 +170,7 @@ Friend Class PumpOptimizationForm
 
         ' The set itself is removed only after the pumps have been cleared, and only when the user
         ' did not cancel. A set used by no pump is deleted without asking.
-        i = LST_ConstraintDataSets.RENVEVIAListSelectedValue
+        i = LST_ConstraintDataSets.AFTListSelectedValue
         With PumpConstraints
             .DeleteConstraintSet(i)
             ' Reset before the list is reloaded. Otherwise a later selection change would write
@@ -216,7 +216,7 @@ Friend Class PumpOptimizationForm
                    & vbNewLine & vbNewLine _
                    & Space(6) & CMDialogErrorCheck(Err.Number)
             Beep()
-            MsgBox(aMsg, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+            MsgBox(aMsg, MsgBoxStyle.Exclamation, AFTAppName)
             Exit Sub
         End If
 
@@ -230,7 +230,7 @@ Friend Class PumpOptimizationForm
         If cnt <> 0 Then
             ' This is not the correct file type
             Beep()
-            MsgBox("This is not a valid Pump Constraint Set file", MsgBoxStyle.Exclamation, RENVEVIAAppName)
+            MsgBox("This is not a valid Pump Constraint Set file", MsgBoxStyle.Exclamation, AFTAppName)
             NewFileClose(FileNum, Nothing, Nothing, Nothing, Nothing)
             Exit Sub
         End If
@@ -350,17 +350,17 @@ Friend Class PumpOptimizationForm
         ' Initialize and display the form
         frm.Text = "Rename Constraint Set"
         frm.LBL_Header.Text = "Constraint Set Name:"
-        frm.TXT_Name.Text = LST_ConstraintDataSets.RENVEVIAListSelectedNameText
+        frm.TXT_Name.Text = LST_ConstraintDataSets.AFTListSelectedNameText
 
         responseChoice = frm.ShowDialog(Me)
         If FormWasCancelled(frm) Then Exit Sub
 
         ' The old name must be read before the list text changes, because it is the key used to
         ' find the constraint on each pump below.
-        aFind = LST_ConstraintDataSets.RENVEVIAListSelectedNameText
+        aFind = LST_ConstraintDataSets.AFTListSelectedNameText
         aName = Trim(frm.TXT_Name.Text)
 
-        iSet = LST_ConstraintDataSets.RENVEVIAListSelectedValue
+        iSet = LST_ConstraintDataSets.AFTListSelectedValue
 
         ' Change the name of the constraint set.
         PumpConstraints.ConstraintSet(iSet).SetName = aName
@@ -377,7 +377,7 @@ Friend Class PumpOptimizationForm
         Next j
 
         'Change the name of the constraint set in the constraint listbox.
-        LST_ConstraintDataSets.RENVEVIAListChangeNameText(LST_ConstraintDataSets.SelectedIndex, aName)
+        LST_ConstraintDataSets.AFTListChangeNameText(LST_ConstraintDataSets.SelectedIndex, aName)
 
     End Sub
 
@@ -427,7 +427,7 @@ Friend Class PumpOptimizationForm
                    & vbNewLine & vbNewLine _
                    & Space(6) & CMDialogErrorCheck(Err.Number)
             Beep()
-            MsgBox(aMsg, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+            MsgBox(aMsg, MsgBoxStyle.Exclamation, AFTAppName)
             Exit Sub
         End If
 
@@ -435,7 +435,7 @@ Friend Class PumpOptimizationForm
 
         If Index = 0 Then
             ' Just the selected item
-            i = LST_ConstraintDataSets.RENVEVIAListSelectedValue
+            i = LST_ConstraintDataSets.AFTListSelectedValue
             j = i
         Else
             ' All the sets
@@ -448,7 +448,7 @@ Friend Class PumpOptimizationForm
         ' overwriting.
         FileOpen(FileNum, DataFilePath, OpenMode.Output, OpenAccess.Default, OpenShare.Shared, -1)
 
-        PrintLine(FileNum, RENVEVIAAppNameVer & " Constraint Sets")
+        PrintLine(FileNum, AFTAppNameVer & " Constraint Sets")
 
         ' LoadConstraintSet looks for this heading to accept the file.
         PrintLine(FileNum, "[PUMP CONSTRAINT SETS]")
@@ -617,12 +617,12 @@ Friend Class PumpOptimizationForm
         ' This list center handles the actual form changing.
         With PumpConstraints
             iSet = .CreateConstraintSet(Trim(frm.TXT_Name.Text))
-            LST_ConstraintDataSets.RENVEVIAListAdd(.ConstraintSet(iSet).SetName, iSet)
+            LST_ConstraintDataSets.AFTListAdd(.ConstraintSet(iSet).SetName, iSet)
         End With
 
         ' After the item is added, select it in the list (it will be the last one in the list)
         With LST_ConstraintDataSets
-            .RENVEVIAListSetSelectedItem(iSet, True)
+            .AFTListSetSelectedItem(iSet, True)
             ' Called directly so the grid and view options are set up for the new set even if the
             ' selection event does not fire.
             LST_ConstraintDataSets_SelectedIndexChanged(Nothing, Nothing)
@@ -765,9 +765,9 @@ Friend Class PumpOptimizationForm
             If e.X >= GRD_ConstraintParams.Left And e.X <= GRD_ConstraintParams.Left + GRD_ConstraintParams.Width _
                      And e.Y >= GRD_ConstraintParams.Top And e.Y <= GRD_ConstraintParams.Top + GRD_ConstraintParams.Height Then
                 'Check to see if constraint sets exist
-                If Me.LST_ConstraintDataSets.RENVEVIAList.Count = 0 Then
+                If Me.LST_ConstraintDataSets.AFTList.Count = 0 Then
                     Dim res As Long
-                    res = MsgBox("You must first create a constraint set. Do you want to create one now?", MsgBoxStyle.Question Or MsgBoxStyle.YesNo, RENVEVIAAppName)
+                    res = MsgBox("You must first create a constraint set. Do you want to create one now?", MsgBoxStyle.Question Or MsgBoxStyle.YesNo, AFTAppName)
                     If res = MsgBoxResult.Yes Then BTN_CreateConstraintSet_Click(BTN_CreateConstraintSet, New System.EventArgs())
                 Else
                     Me.LST_ConstraintDataSets.SelectedIndex = 0
@@ -821,7 +821,7 @@ Friend Class PumpOptimizationForm
                 End If
 
                 Beep()
-                MsgBox(ErrMsg, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+                MsgBox(ErrMsg, MsgBoxStyle.Exclamation, AFTAppName)
                 e.Cancel = True
             End If
 
@@ -882,7 +882,7 @@ Friend Class PumpOptimizationForm
             LoadContraintSetInfo()
         Else
             Call EnableGrid(Me.GRD_ConstraintParams, True, False)
-            mvarCurrentConstraintSet = LST_ConstraintDataSets.RENVEVIAListSelectedValue()
+            mvarCurrentConstraintSet = LST_ConstraintDataSets.AFTListSelectedValue()
             LoadContraintSetInfo()
             OPT_ShowConstraintParams_All.Enabled = True
             OPT_ShowConstraintParams_Selected.Enabled = True

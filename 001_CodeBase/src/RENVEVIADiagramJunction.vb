@@ -490,7 +490,7 @@ Imports Northwoods.Go.Draw
         mRENVEVIAImage.AddSelectionHandles(sel, mRENVEVIAImage)
     End Sub
 
-    Public RENVEVIAAnchoredAnnotation As RENVEVIADiagramAnnotation
+    Public RENVEVIAAnchoredAnnotation As AFTDiagramAnnotation
 
     Public Overrides ReadOnly Property SelectionObject As Northwoods.Go.GoObject
         Get

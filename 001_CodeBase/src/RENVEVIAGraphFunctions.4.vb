@@ -9,7 +9,7 @@ Partial Module RENVEVIAGraphFunctions
 	Private Class PvS_PumpWorkingData
 
 		Friend PumpIndex As Integer
-		Friend PumpObj As JunctionCommon
+		Friend PumpObj As CJctCommon
 		Friend PumpConfig As PumpConfig
 		Friend FactorFlow, FactorDp As Single
 		Friend HToP As Single
@@ -393,11 +393,11 @@ Partial Module RENVEVIAGraphFunctions
 		''' <summary>
 		''' One temporary copy per tag in IgnoreControlValveByTag, keyed by that tag.
 		''' </summary>
-		Friend Function CreateControlValveRestorationPoints() As Dictionary(Of Integer, JunctionCommon)
-			CreateControlValveRestorationPoints = New Dictionary(Of Integer, JunctionCommon)
+		Friend Function CreateControlValveRestorationPoints() As Dictionary(Of Integer, CJctCommon)
+			CreateControlValveRestorationPoints = New Dictionary(Of Integer, CJctCommon)
 			For Each PumpTag In Me.IgnoreControlValveByTag.Keys
 				Dim Pindex As Integer = JctIndexFromTag(PumpTag)
-				CreateControlValveRestorationPoints.Add(PumpTag, New JunctionCommon)
+				CreateControlValveRestorationPoints.Add(PumpTag, New CJctCommon)
 				CreateControlValveRestorationPoints(PumpTag).InitializeJctType(objtypesEnum.husky_in)
 				CreateControlValveRestorationPoints(PumpTag).ThisIsATempObj = True
 				CreateControlValveRestorationPoints(PumpTag).CopyMeFrom(JctObj(Pindex), objtypesEnum.control_valve)
@@ -405,11 +405,11 @@ Partial Module RENVEVIAGraphFunctions
 		End Function
 
 		'used in graphing curve set tool
-		Friend Function CreatePumpRestorationPoint(PumpIndex As Integer) As JunctionCommon
+		Friend Function CreatePumpRestorationPoint(PumpIndex As Integer) As CJctCommon
 
 			' The copy is marked temporary, so it is a separate object from the live junction in
 			' JctObj.
-			CreatePumpRestorationPoint = New JunctionCommon
+			CreatePumpRestorationPoint = New CJctCommon
 			CreatePumpRestorationPoint.InitializeJctType(objtypesEnum.pump)
 			CreatePumpRestorationPoint.ThisIsATempObj = True
 			CreatePumpRestorationPoint.CopyMeFrom(JctObj(PumpIndex), objtypesEnum.control_valve)
@@ -420,12 +420,12 @@ Partial Module RENVEVIAGraphFunctions
 		''' Tags with a negative junction index are skipped, so the result can have fewer entries
 		''' than PumpCurveSetByTag.
 		''' </summary>
-		Friend Function CreatePumpRestorationPoints() As Dictionary(Of Integer, JunctionCommon)
-			CreatePumpRestorationPoints = New Dictionary(Of Integer, JunctionCommon)
+		Friend Function CreatePumpRestorationPoints() As Dictionary(Of Integer, CJctCommon)
+			CreatePumpRestorationPoints = New Dictionary(Of Integer, CJctCommon)
 			For Each PumpTag In Me.PumpCurveSetByTag.Keys
 				Dim Pindex As Integer = JctIndexFromTag(PumpTag)
 				If Pindex < 0 Then Continue For
-				Dim NewPump As New JunctionCommon
+				Dim NewPump As New CJctCommon
 				NewPump.InitializeJctType(objtypesEnum.pump)
 				NewPump.ThisIsATempObj = True
 				NewPump.CopyMeFrom(JctObj(Pindex), objtypesEnum.control_valve)

@@ -25,7 +25,7 @@ Partial Friend Class ReliefValveForm
     End Enum
 
     ''' <summary>
-    ''' These values are compared with LST_Profiles.RENVEVIAListSelectedValue, so items 0 to 4 in
+    ''' These values are compared with LST_Profiles.AFTListSelectedValue, so items 0 to 4 in
     ''' that list must carry these values in this order.
     ''' </summary>
     Private Enum rvPresetProfilesEnum
@@ -55,7 +55,7 @@ Partial Friend Class ReliefValveForm
             If Not IsNumeric(.EditText) Then
                 s = "Only real numbers are allowed. "
                 s = s & " Please enter a new value."
-                MsgBox(s, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+                MsgBox(s, MsgBoxStyle.Exclamation, AFTAppName)
                 e.Cancel = True
                 Exit Sub
             End If
@@ -68,14 +68,14 @@ Partial Friend Class ReliefValveForm
                     If CommonNumbers.CSingle(.EditText, False, False) >= CommonNumbers.CSingle(.get_TextMatrix(e.Row, 0), False, False) Then
                         s = "The To Percent value must be less than the From Percent value. "
                         s = s & " Please enter a new value."
-                        MsgBox(s, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+                        MsgBox(s, MsgBoxStyle.Exclamation, AFTAppName)
                         e.Cancel = True
                         Exit Sub
                     End If
                     If CommonNumbers.CSingle(.EditText, False, False) <= 0 Then
                         s = "The Percentage values entered must be greater than zero. "
                         s = s & " Please enter a new value."
-                        MsgBox(s, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+                        MsgBox(s, MsgBoxStyle.Exclamation, AFTAppName)
                         e.Cancel = True
                         Exit Sub
                     End If
@@ -84,7 +84,7 @@ Partial Friend Class ReliefValveForm
                     If CommonNumbers.CSingle(.EditText, False, False) <= 0 Then
                         s = "The closing rates must be greater than zero. "
                         s = s & " Please enter a new value."
-                        MsgBox(s, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+                        MsgBox(s, MsgBoxStyle.Exclamation, AFTAppName)
                         e.Cancel = True
                         Exit Sub
                     End If
@@ -93,7 +93,7 @@ Partial Friend Class ReliefValveForm
                     If CommonNumbers.CSingle(.EditText, False, False) <= 0 Then
                         s = "The opening rates must be greater than zero. "
                         s = s & " Please enter a new value."
-                        MsgBox(s, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+                        MsgBox(s, MsgBoxStyle.Exclamation, AFTAppName)
                         e.Cancel = True
                         Exit Sub
                     End If
@@ -154,7 +154,7 @@ Partial Friend Class ReliefValveForm
 	Private Sub CHK_RemoteSensing_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CHK_RemoteSensing.CheckedChanged
         If CHK_RemoteSensing.Checked Then
             ' Remote controls and the inlet default are set only once a remote pipe is chosen.
-            If (CMB_RemotePipe.RENVEVIAListSelectedValue > 0) Then
+            If (CMB_RemotePipe.AFTListSelectedValue > 0) Then
                 CommonControls.EnableControlsInContainer(Me, FRM_RemoteSensing, True, False, True)
 
                 If CHK_SurgeAnticipation.Checked Then
@@ -193,7 +193,7 @@ Partial Friend Class ReliefValveForm
             ' its units list is emptied.
             TXT_Pressure.Text = ""
             TXT_Pressure.Enabled = False
-            CMB_PressureUnits.RENVEVIAList.Clear()
+            CMB_PressureUnits.AFTList.Clear()
             CMB_PressureUnits.Enabled = False
 
             PIC_PressureIllustration.Image = IMG_PressureIllustrations.Images(CInt(PressureIllustrations.PressurePressureRemote))
@@ -205,7 +205,7 @@ Partial Friend Class ReliefValveForm
 
             ' Unchecking this runs its own handler, which clears the low remote setpoint.
             CHK_SurgeAnticipation.Checked = False
-            CMB_RemoteSetpointUnits_High.RENVEVIAList.Clear()
+            CMB_RemoteSetpointUnits_High.AFTList.Clear()
 
             PIC_SetPressure.Enabled = True
             PIC_SetPressure.BackColor = System.Drawing.Color.Green
@@ -245,7 +245,7 @@ Partial Friend Class ReliefValveForm
             TXT_RemoteSetpoint_Low.Text = ""
             TXT_RemoteSetpoint_Low.Enabled = False
             CMB_RemoteSetpointUnits_Low.Enabled = False
-            CMB_RemoteSetpointUnits_Low.RENVEVIAList.Clear()
+            CMB_RemoteSetpointUnits_Low.AFTList.Clear()
 
             ' The surge-anticipation opening limit cannot stay selected without surge
             ' anticipation, so Always takes its place.
@@ -264,7 +264,7 @@ Partial Friend Class ReliefValveForm
 		Dim DAUsed As Boolean
 		
 		If e.Index < 0 Then Exit Sub
-		DASetID = CType(LST_DesignAlerts.Items(e.Index), RENVEVIAListItem).Value
+		DASetID = CType(LST_DesignAlerts.Items(e.Index), AFTListItem).Value
 		' ItemCheck fires before the item's state changes, so the new state is read from
 		' e.NewValue. Unchecked (0) gives False; Checked (1) and Indeterminate (2) give True.
 		DAUsed = CBool(e.NewValue)
@@ -282,7 +282,7 @@ Partial Friend Class ReliefValveForm
 	End Sub
 
     Private Sub LST_Profiles_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles LST_Profiles.SelectedIndexChanged
-        Select Case LST_Profiles.RENVEVIAListSelectedValue
+        Select Case LST_Profiles.AFTListSelectedValue
             Case rvPresetProfilesEnum.rvPresetProfilesGeneral
 
                 OPT_OpenType_Snap.Checked = True
@@ -395,7 +395,7 @@ Partial Friend Class ReliefValveForm
 	
 	Private Sub LST_Undefined_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles LST_Undefined.SelectedIndexChanged
 		With LST_Undefined
-			If .RENVEVIAList.Count > 0 Then
+			If .AFTList.Count > 0 Then
 				' Any selection is cleared at once, so the list works for display only. Setting -1
 				' again raises no further change once nothing is selected.
 				.SelectedIndex = -1
@@ -449,7 +449,7 @@ Partial Friend Class ReliefValveForm
 
         If CustIndex <= 0 Then
             msg = "Could not find specified custom junction type in user database."
-            MsgBox(msg, MsgBoxStyle.Information, RENVEVIAAppName)
+            MsgBox(msg, MsgBoxStyle.Information, AFTAppName)
             LoadFlag = False
             Exit Sub
         End If
@@ -494,10 +494,10 @@ Partial Friend Class ReliefValveForm
         ' Only the first entry, when it has this text, copies the parent's data, with junction
         ' number 0 and the parent flag set.
         If s = "Parent Junction Data" And CMB_SameAs.SelectedIndex = 0 Then
-            JctIndex = CMB_SameAs.RENVEVIAListSelectedValue
+            JctIndex = CMB_SameAs.AFTListSelectedValue
             Me.CopyOtherJct(JctIndex, 0, True)
         Else
-            JctIndex = CMB_SameAs.RENVEVIAListSelectedValue
+            JctIndex = CMB_SameAs.AFTListSelectedValue
             OtherJunctionNum = JctObj(JctIndex).Number
             ' Copying a junction onto itself is skipped.
             If JctIndex = CurrentJctIndex Then Exit Sub

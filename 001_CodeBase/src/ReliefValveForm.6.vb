@@ -268,7 +268,7 @@ Partial Friend Class ReliefValveForm
         If JI > 0 Then
             ' "Parent Junction Data" is offered only when a parent index is found. Clearing the
             ' selection keeps the new entry from being chosen on load.
-            Call CMB_SameAs.RENVEVIAListInsert(0, "Parent Junction Data", JI)
+            Call CMB_SameAs.AFTListInsert(0, "Parent Junction Data", JI)
             CMB_SameAs.SelectedIndex = -1
         End If
 

@@ -26,12 +26,12 @@ Partial Class ReliefValveForm
     Friend WithEvents CHK_RemoteSensing As System.Windows.Forms.CheckBox
     Friend WithEvents OPT_RemoteOutlet As System.Windows.Forms.RadioButton
     Friend WithEvents OPT_RemoteInlet As System.Windows.Forms.RadioButton
-    Public WithEvents CMB_RemotePipe As RENVEVIAComboBox
+    Public WithEvents CMB_RemotePipe As AFTComboBox
     Friend WithEvents LBL_RemotePipe As System.Windows.Forms.Label
-    Public WithEvents CMB_BlowdownPressureUnits As RENVEVIAComboBox
+    Public WithEvents CMB_BlowdownPressureUnits As AFTComboBox
     Public WithEvents TXT_BlowdownPressure As System.Windows.Forms.TextBox
     Public WithEvents LBL_BlowdownPressure As System.Windows.Forms.Label
-    Public WithEvents CMB_OverpressureUnits As RENVEVIAComboBox
+    Public WithEvents CMB_OverpressureUnits As AFTComboBox
     Public WithEvents TXT_Overpressure As System.Windows.Forms.TextBox
     Public WithEvents LBL_OverPressure As System.Windows.Forms.Label
     Friend WithEvents CHK_ConstantBackpressure As System.Windows.Forms.CheckBox

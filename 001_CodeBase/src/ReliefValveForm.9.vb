@@ -504,7 +504,7 @@ Partial Friend Class ReliefValveForm
         If OPT_LinearLoss.Checked = True Then BTN_Constants.Enabled = False
         ' The profile selection handler is replayed after the controls are reconfigured, so
         ' anything it sets reflects the new modes.
-        If LST_Profiles.RENVEVIAListSelectedValue <> Nothing Then LST_Profiles_SelectedIndexChanged(LST_Profiles, New System.EventArgs())
+        If LST_Profiles.AFTListSelectedValue <> Nothing Then LST_Profiles_SelectedIndexChanged(LST_Profiles, New System.EventArgs())
         If HighlightOn <> 0 Then ToggleHighlightTwice()
     End Sub
 

@@ -25,7 +25,7 @@ Partial Class ReliefValveForm
 
     Public WithEvents TIM_ButtonFlash As System.Windows.Forms.Timer
     Public WithEvents TXT_Elevation As System.Windows.Forms.TextBox
-    Public WithEvents CMB_ElevationUnits As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_ElevationUnits As CodeBase.AFTComboBox
     Public WithEvents TXT_ElevationOut As System.Windows.Forms.TextBox
     Public WithEvents CHK_ElevationSame As System.Windows.Forms.CheckBox
     Public WithEvents LBL_ElevationIn As System.Windows.Forms.Label
@@ -36,20 +36,20 @@ Partial Class ReliefValveForm
     Public WithEvents LBL_DownstreamPipe As System.Windows.Forms.Label
     Public WithEvents LBL_UpstreamPipe As System.Windows.Forms.Label
     Public WithEvents FRM_Pipes As System.Windows.Forms.GroupBox
-    Public WithEvents CMB_SameAs As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_SameAs As CodeBase.AFTComboBox
     Public WithEvents BTN_Jump As System.Windows.Forms.Button
-    Public WithEvents CMB_Name As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_Name As CodeBase.AFTComboBox
     Public WithEvents BTN_OK As System.Windows.Forms.Button
     Public WithEvents BTN_Cancel As System.Windows.Forms.Button
     Public WithEvents BTN_Help As System.Windows.Forms.Button
     Public WithEvents TXT_JctNumber As System.Windows.Forms.TextBox
-    Public WithEvents CMB_CustomList As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_CustomList As CodeBase.AFTComboBox
     Public WithEvents TXT_Loss As System.Windows.Forms.TextBox
     Public WithEvents TXT_xt As System.Windows.Forms.TextBox
     Public WithEvents TXT_FL As System.Windows.Forms.TextBox
     Public WithEvents TXT_FD As System.Windows.Forms.TextBox
     Public WithEvents TXT_ID As System.Windows.Forms.TextBox
-    Public WithEvents CMB_IDUnits As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_IDUnits As CodeBase.AFTComboBox
     Public WithEvents BTN_FLInfo As System.Windows.Forms.Button
     Public WithEvents BTN_FDInfo As System.Windows.Forms.Button
     Public WithEvents BTN_IDInfo As System.Windows.Forms.Button
@@ -63,16 +63,16 @@ Partial Class ReliefValveForm
     Public WithEvents LBL_FDOptional As System.Windows.Forms.Label
     Public WithEvents LBL_IDOptional As System.Windows.Forms.Label
     Public WithEvents FRM_Loss As System.Windows.Forms.Panel
-    Public WithEvents CMB_RestrictedAreaUnits As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_RestrictedAreaUnits As CodeBase.AFTComboBox
     Public WithEvents TXT_RestrictedArea As System.Windows.Forms.TextBox
     Public WithEvents FRM_RestrictedArea As System.Windows.Forms.GroupBox
-    Public WithEvents CMB_BaseAreaType As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_BaseAreaType As CodeBase.AFTComboBox
     Public WithEvents TXT_UserBaseArea As System.Windows.Forms.TextBox
-    Public WithEvents CMB_UserBaseAreaUnits As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_UserBaseAreaUnits As CodeBase.AFTComboBox
     Public WithEvents FRM_BaseAreaType As System.Windows.Forms.GroupBox
     Public WithEvents TXT_BackPressure As System.Windows.Forms.TextBox
-    Public WithEvents CMB_BackPressureUnits As CodeBase.RENVEVIAComboBox
-    Public WithEvents CMB_PressureUnits As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_BackPressureUnits As CodeBase.AFTComboBox
+    Public WithEvents CMB_PressureUnits As CodeBase.AFTComboBox
     Public WithEvents TXT_Pressure As System.Windows.Forms.TextBox
     Public WithEvents LBL_BackPressure As System.Windows.Forms.Label
     Public WithEvents LBL_PressureControl As System.Windows.Forms.Label

@@ -21,7 +21,7 @@ Friend Partial Class ReliefValveForm
     ''' for it must use AddHandler.
     ''' </summary>
     Public ToolTip1 As System.Windows.Forms.ToolTip
-    Friend WithEvents LST_Profiles As CodeBase.RENVEVIAListBox
+    Friend WithEvents LST_Profiles As CodeBase.AFTListBox
     Friend WithEvents FRM_RateLimits As System.Windows.Forms.GroupBox
     Friend WithEvents CHK_ApplyClosingRate As System.Windows.Forms.CheckBox
     Friend WithEvents CHK_ApplyOpeningRate As System.Windows.Forms.CheckBox

@@ -12,10 +12,10 @@
 	'Required by the Windows Form Designer
 	Private components As System.ComponentModel.IContainer
 	Public ToolTip1 As System.Windows.Forms.ToolTip
-	Public WithEvents LST_LoadMixures As RENVEVIACheckedListBox
+	Public WithEvents LST_LoadMixures As AFTCheckedListBox
 	Public WithEvents BTN_Cancel As System.Windows.Forms.Button
 	Public WithEvents BTN_OK As System.Windows.Forms.Button
-	Public WithEvents LST_Mixtures As RENVEVIAListBox
+	Public WithEvents LST_Mixtures As AFTListBox
 	Public WithEvents LBL_Heading As System.Windows.Forms.Label
 	'NOTE: The following procedure is required by the Windows Form Designer
 	'It can be modified using the Windows Form Designer.
@@ -26,8 +26,8 @@
         Me.BTN_Cancel = New System.Windows.Forms.Button()
         Me.BTN_OK = New System.Windows.Forms.Button()
         Me.LBL_Heading = New System.Windows.Forms.Label()
-        Me.LST_LoadMixures = New RENVEVIACheckedListBox()
-        Me.LST_Mixtures = New RENVEVIAListBox()
+        Me.LST_LoadMixures = New AFTCheckedListBox()
+        Me.LST_Mixtures = New AFTListBox()
         Me.SuspendLayout()
         '
         'BTN_Cancel

@@ -18,8 +18,8 @@ Friend Class ScenarioComparisonData
         ''' Integer is the key of the matching entry in the shared RawDataSets.
         ''' </summary>
         Friend IndexedData As Dictionary(Of Integer, Object) 'Holds any editable objects indexed by app numbers to the object value
-        Private Pipe As Pipe_Cls
-        Private Jct As JunctionCommon
+        Private Pipe As CPipe
+        Private Jct As CJctCommon
 
         ''' <summary>
         ''' Constructor for Pipe Objects
@@ -40,7 +40,7 @@ Friend Class ScenarioComparisonData
 
                 'Initialize the indexed data object
                 IndexedData = New Dictionary(Of Integer, Object)
-                Pipe = New Pipe_Cls
+                Pipe = New CPipe
                 ' The flag is set before ParseData so it is already in effect while the string is
                 ' parsed.
                 Pipe.ThisIsATempObj = True
@@ -86,7 +86,7 @@ Friend Class ScenarioComparisonData
                 IndexedData = New Dictionary(Of Integer, Object)
 
                 JctType = JctObj(MDJctIndex).JctType
-                Jct = New JunctionCommon
+                Jct = New CJctCommon
                 ' The type has to be set before ParseData so the string is parsed for the right
                 ' junction kind.
                 Jct.InitializeJctType(JctType)

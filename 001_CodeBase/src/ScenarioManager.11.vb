@@ -221,7 +221,7 @@ Partial Friend Class ScenarioManager
             ' the user reads them.
             System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
 
-            msg = "An error occurred loading scenario into " & RENVEVIAAppName & "."
+            msg = "An error occurred loading scenario into " & AFTAppName & "."
             msg = msg & vbNewLine & ReadResult
             ShowMessage(msg, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Exclamation, Nothing, HelpSource.HelpEnum.helpNone, System.Windows.Forms.MessageBoxDefaultButton.Button1, Nothing)
 
@@ -629,7 +629,7 @@ Partial Friend Class ScenarioManager
         'start with a project file that has no junction data
         If MaxJctIndex = 0 Then ReDim JctObj(0)
         JctObj(0) = Nothing
-        JctObj(0) = New JunctionCommon()
+        JctObj(0) = New CJctCommon()
         'gets parent junctions AND Pipes
         BuildParentData(StartSenarioIndex, False) 'get parent junction list for this scenario
         mvarScenario(StartSenarioIndex).ConvertJctsInScenario()

@@ -228,7 +228,7 @@ Partial Friend Class ScenarioManager
                 If Not EmptyString(.TransientOutputFileName) Then 'in theory, should never be empty string
                     'check for duplicate output file names
                     'NOTE: input file name should be same as transient output file name (under most circumstances)
-                    If OutputFileNameDifferentFromInput(.TransientOutputFileName) Or (ToUpperRENVEVIA(.TransientOutputFileNameFullPath) <> ToUpperRENVEVIA(BuildFilePath(.TransientOutputFileName, 7, 0))) Then
+                    If OutputFileNameDifferentFromInput(.TransientOutputFileName) Or (ToUpperAFT(.TransientOutputFileNameFullPath) <> ToUpperAFT(BuildFilePath(.TransientOutputFileName, 7, 0))) Then
                         If FileExists(.TransientOutputFileNameFullPath) Then 'output file not unique
                             .TransientOutputFileName = RenameOutFile(.TransientOutputFileName, .TransientOutputFileNameFullPath, False)
                         Else 'input file path/name is now empty, will save as transient output file name in scenario transient output section

@@ -362,7 +362,7 @@ Partial Friend Class ScenarioManager
         Dim ScenIndexOrderList(mvarNumScenarios) As Integer
         Dim NumProcessedScens As Integer = 0
         ReDim PipeObj(1)
-        PipeObj(0) = New Pipe_Cls
+        PipeObj(0) = New CPipe
 
         ' Fills ScenIndexOrderList(1 To NumProcessedScens) with scenario indices starting from
         ' scenario 1, parents ahead of children, as both loops below assume.
@@ -453,12 +453,12 @@ ErrHandler:
         JctWSColorList = New List(Of Color)
 
         Dim JctDataString As String
-        Dim TempJunction As JunctionCommon
+        Dim TempJunction As CJctCommon
         If ScenarioIndex = -1 Then
             'Read through all scenarios to get the junction labels
             For ScenarioCount = 1 To mvarNumScenarios
                 For JunctionCounter = 0 To mvarScenario(ScenarioCount).NumScenarioJcts - 1
-                    TempJunction = New JunctionCommon
+                    TempJunction = New CJctCommon
                     JctDataString = mvarScenario(ScenarioCount).ScenarioJctListData(JunctionCounter, False)
                     ' Entries marked DELETED and strings with empty fields (",,,,", or a leading
                     ' or trailing comma) are skipped before parsing.
@@ -494,7 +494,7 @@ ErrHandler:
 
         Else
             For JunctionCounter = 0 To mvarScenario(ScenarioIndex).NumScenarioJctsTotal - 1
-                TempJunction = New JunctionCommon
+                TempJunction = New CJctCommon
                 JctDataString = mvarScenario(ScenarioIndex).ScenarioJctListData(JunctionCounter, True)
                 ' Same filter as the all-scenario branch, and empty strings are also skipped.
                 If Not (JctDataString.Contains("DELETED") OrElse JctDataString.Contains(",,,,")) And Not JctDataString.StartsWith(",") And Not JctDataString.EndsWith(",") And JctDataString <> "" Then
@@ -541,12 +541,12 @@ ErrHandler:
         PipeWSColorList = New List(Of Color)
 
         Dim PipeDataString As String
-        Dim TempPipe As Pipe_Cls
+        Dim TempPipe As CPipe
         If ScenarioIndex = -1 Then
             'Read through all scenarios to get the pipe labels
             For ScenarioCount = 1 To mvarNumScenarios
                 For PipeCounter = 0 To mvarScenario(ScenarioCount).NumScenarioPipes - 1
-                    TempPipe = New Pipe_Cls
+                    TempPipe = New CPipe
                     PipeDataString = mvarScenario(ScenarioCount).ScenarioPipeListData(PipeCounter, False)
                     If Not (PipeDataString.Contains("DELETED") OrElse PipeDataString.Contains(",,,,")) And Not PipeDataString.StartsWith(",") And Not PipeDataString.EndsWith(",") Then
                         TempPipe.ThisIsATempObj = True
@@ -589,7 +589,7 @@ ErrHandler:
 
         Else
             For PipeCounter = 0 To mvarScenario(ScenarioIndex).NumScenarioPipesTotal - 1
-                TempPipe = New Pipe_Cls
+                TempPipe = New CPipe
                 PipeDataString = mvarScenario(ScenarioIndex).ScenarioPipeListData(PipeCounter, True)
                 If Not (PipeDataString.Contains("DELETED") OrElse PipeDataString.Contains(",,,,")) And Not PipeDataString.StartsWith(",") And Not PipeDataString.EndsWith(",") And PipeDataString <> "" Then
                     TempPipe.ThisIsATempObj = True

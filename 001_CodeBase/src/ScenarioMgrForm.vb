@@ -162,7 +162,7 @@ Friend Class ScenarioMgrForm
 
         Msg = "This will delete the selected scenario and all its children. Do you want to delete " & TVW_Scenarios.SelectedNode.Text & "?"
         ' DefaultButton2 makes No the default, so pressing Enter does not delete.
-        response = MsgBox(Msg, MsgBoxStyle.Question Or MsgBoxStyle.YesNo Or MsgBoxStyle.DefaultButton2, RENVEVIAAppName)
+        response = MsgBox(Msg, MsgBoxStyle.Question Or MsgBoxStyle.YesNo Or MsgBoxStyle.DefaultButton2, AFTAppName)
         If response = MsgBoxResult.No Then Exit Sub
 
         Call DeleteScenarioRecursive(ScenarioIndex, False)
@@ -210,7 +210,7 @@ Friend Class ScenarioMgrForm
         End If
 
         Msg = "This will delete ALL the CHILDREN of the selected scenario. Do you want to delete all the scenarios below " & TVW_Scenarios.SelectedNode.Text & "?"
-        response = MsgBox(Msg, MsgBoxStyle.Question Or MsgBoxStyle.YesNo Or MsgBoxStyle.DefaultButton2, RENVEVIAAppName)
+        response = MsgBox(Msg, MsgBoxStyle.Question Or MsgBoxStyle.YesNo Or MsgBoxStyle.DefaultButton2, AFTAppName)
         If response = MsgBoxResult.No Then Exit Sub
 
         Call DeleteScenarioRecursive(ScenarioIndex, DeleteChildrenOnly:=True)
@@ -289,7 +289,7 @@ Friend Class ScenarioMgrForm
             If Response <> DialogResult.OK Then Exit Sub
             ChildName = Trim(.TXT_Name.Text)
             If Len(ChildName) = 0 Then
-                MsgBox("You must specify a name for the scenario.", MsgBoxStyle.Exclamation, RENVEVIAAppName)
+                MsgBox("You must specify a name for the scenario.", MsgBoxStyle.Exclamation, AFTAppName)
                 Exit Sub
             End If
         End With
@@ -380,7 +380,7 @@ Friend Class ScenarioMgrForm
             ChildScenarioIndex = .GetScenarioIndex(ChildScenarioPath)
 
             Msg = "This will move the selected child scenario up one level (i.e. to be a sibling of its current parent scenario). Do you want to move the child up?"
-            response = MsgBox(Msg, MsgBoxStyle.Question Or MsgBoxStyle.YesNo Or MsgBoxStyle.DefaultButton2, RENVEVIAAppName)
+            response = MsgBox(Msg, MsgBoxStyle.Question Or MsgBoxStyle.YesNo Or MsgBoxStyle.DefaultButton2, AFTAppName)
             If response = MsgBoxResult.No Then Exit Sub
 
             Call .PromoteChild(ChildScenarioIndex, True)
@@ -435,7 +435,7 @@ Friend Class ScenarioMgrForm
     If Err.Number Then
       ErrMsg = "The following error occurred while saving to file:" & vbCrLf & vbCrLf
       ErrMsg = ErrMsg & Space(6) & CMDialogErrorCheck(Err.Number)
-      MsgBox(ErrMsg, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+      MsgBox(ErrMsg, MsgBoxStyle.Exclamation, AFTAppName)
       Exit Sub
     End If
 
@@ -448,7 +448,7 @@ Friend Class ScenarioMgrForm
       ' The saved scenario becomes the base scenario in the new file, so a numeric-only name is
       ' refused before anything is written.
       If IsNumeric(Trim(.Scenario(ScenarioIndex).Name)) Then
-        MsgBox("The name of the new base scenario cannot be only numeric. Please rename the scenario first and then save it to a file. You can change its name back in THIS model once the scneario has been saved to the other file.", MsgBoxStyle.Exclamation, RENVEVIAAppName)
+        MsgBox("The name of the new base scenario cannot be only numeric. Please rename the scenario first and then save it to a file. You can change its name back in THIS model once the scneario has been saved to the other file.", MsgBoxStyle.Exclamation, AFTAppName)
         Exit Sub
       End If
       With .Scenario(ScenarioIndex)

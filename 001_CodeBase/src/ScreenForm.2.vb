@@ -16,7 +16,7 @@ Partial Friend Class ScreenForm
   Public WithEvents BTN_DAAll As System.Windows.Forms.Button
   Public WithEvents BTN_DANone As System.Windows.Forms.Button
   Public WithEvents BTN_DAManager As System.Windows.Forms.Button
-  Public WithEvents LST_DesignAlerts As RENVEVIACheckedListBox
+  Public WithEvents LST_DesignAlerts As AFTCheckedListBox
 #End Region
 
 	
@@ -24,13 +24,13 @@ Partial Friend Class ScreenForm
 	''' The properties below expose this form's controls and data to the shared junction code
 	''' through the three interfaces.
 	''' </summary>
-	Public ReadOnly Property cCMB_CustomList() As RENVEVIAComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_CustomList
+	Public ReadOnly Property cCMB_CustomList() As AFTComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_CustomList
     Get
       cCMB_CustomList = CMB_CustomList
     End Get
 	End Property
 	
-	Public ReadOnly Property cCMB_Name() As RENVEVIAComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_Name
+	Public ReadOnly Property cCMB_Name() As AFTComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_Name
     Get
       cCMB_Name = CMB_Name
     End Get
@@ -113,26 +113,26 @@ Partial Friend Class ScreenForm
 	End Property
 	
 	
-	Public ReadOnly Property cCMB_ElevationUnits() As RENVEVIAComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_ElevationUnits
+	Public ReadOnly Property cCMB_ElevationUnits() As AFTComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_ElevationUnits
     Get
       cCMB_ElevationUnits = CMB_ElevationUnits
     End Get
 	End Property
 	
-	Public ReadOnly Property cCMB_IconSize() As RENVEVIAComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_IconSize
+	Public ReadOnly Property cCMB_IconSize() As AFTComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_IconSize
     Get
       cCMB_IconSize = CMB_IconSize
     End Get
 	End Property
 	
 	
-	Public ReadOnly Property cCMB_InitialPressureUnits() As RENVEVIAComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_InitialPressureUnits
+	Public ReadOnly Property cCMB_InitialPressureUnits() As AFTComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_InitialPressureUnits
     Get
       cCMB_InitialPressureUnits = CMB_InitialPressureUnits
     End Get
 	End Property
 	
-	Public ReadOnly Property cCMB_InitialTemperatureUnits() As RENVEVIAComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_InitialTemperatureUnits
+	Public ReadOnly Property cCMB_InitialTemperatureUnits() As AFTComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_InitialTemperatureUnits
     Get
       cCMB_InitialTemperatureUnits = CMB_InitialTemperatureUnits
     End Get
@@ -270,7 +270,7 @@ Partial Friend Class ScreenForm
     End Get
 	End Property
 	
-	Public ReadOnly Property cCMB_BaseAreaType() As RENVEVIAComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_BaseAreaType
+	Public ReadOnly Property cCMB_BaseAreaType() As AFTComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_BaseAreaType
     Get
       cCMB_BaseAreaType = CMB_BaseAreaType
     End Get
@@ -282,7 +282,7 @@ Partial Friend Class ScreenForm
     End Get
 	End Property
 	
-	Public ReadOnly Property cCMB_UserBaseAreaUnits() As RENVEVIAComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_UserBaseAreaUnits
+	Public ReadOnly Property cCMB_UserBaseAreaUnits() As AFTComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_UserBaseAreaUnits
     Get
       cCMB_UserBaseAreaUnits = CMB_UserBaseAreaUnits
     End Get
@@ -381,11 +381,11 @@ Partial Friend Class ScreenForm
     End Get
 	End Property
 	
-	Public Property cCMB_MultiplierDiameterUnits() As RENVEVIAComboBox Implements JUNCTION.iSpecWinOptimization.cCMB_MultiplierDiameterUnits
+	Public Property cCMB_MultiplierDiameterUnits() As AFTComboBox Implements JUNCTION.iSpecWinOptimization.cCMB_MultiplierDiameterUnits
     Get
       cCMB_MultiplierDiameterUnits = CMB_MultiplierDiameterUnits
     End Get
-    Set(ByVal Value As RENVEVIAComboBox)
+    Set(ByVal Value As AFTComboBox)
       ' Assigning re-points the field only; the combo box that is already on the form stays where
       ' it is.
       CMB_MultiplierDiameterUnits = Value
@@ -482,7 +482,7 @@ Partial Friend Class ScreenForm
 		' One tab stop, at 50, splits each cost line into two columns.
 		Dim tabarray(0) As Integer
 		tabarray(0) = 50
-    Dim Response As Integer = CommonControls.SetTabStopsInRENVEVIAListBox(LST_CostsInfo, tabarray)
+    Dim Response As Integer = CommonControls.SetTabStopsInAFTListBox(LST_CostsInfo, tabarray)
 		
 		
     SetDefaultGraphStyle(GRA_Curve)
@@ -560,7 +560,7 @@ Partial Friend Class ScreenForm
     End If
 
     Dim TempJctScreen As CJctScreen
-    Dim TempJctItem As RENVEVIAListItem
+    Dim TempJctItem As AFTListItem
 		
     TempJctScreen = FormJctObj.JScreen
 		
@@ -679,11 +679,11 @@ Partial Friend Class ScreenForm
     ' SELECTED is 1-based, and element 0 is never used.
     NumSEL = 0
     With LST_Constraints
-      For I_Renamed = 0 To .RENVEVIAList.Count - 1
+      For I_Renamed = 0 To .AFTList.Count - 1
         If .GetItemChecked(I_Renamed) = True Then
           NumSEL = NumSEL + 1
           ReDim Preserve SELECTED(NumSEL)
-          SELECTED(NumSEL) = .RENVEVIAList(I_Renamed).Name
+          SELECTED(NumSEL) = .AFTList(I_Renamed).Name
         End If
       Next
     End With
@@ -692,9 +692,9 @@ Partial Friend Class ScreenForm
     JctConstraints.LoadConstraintList(LST_Constraints, FormJctObj.JctType)
 
     ' The select buttons are enabled only when the list has items.
-    BTN_SelectConstraint_All.Enabled = (LST_Constraints.RENVEVIAList.Count > 0)
-    BTN_SelectConstraint_None.Enabled = (LST_Constraints.RENVEVIAList.Count > 0)
-    BTN_SelectConstraint_Invert.Enabled = (LST_Constraints.RENVEVIAList.Count > 0)
+    BTN_SelectConstraint_All.Enabled = (LST_Constraints.AFTList.Count > 0)
+    BTN_SelectConstraint_None.Enabled = (LST_Constraints.AFTList.Count > 0)
+    BTN_SelectConstraint_Invert.Enabled = (LST_Constraints.AFTList.Count > 0)
 
     ' A saved name is re-checked only if the reloaded list still contains it. Constraints removed
     ' in the manager dialog drop out.

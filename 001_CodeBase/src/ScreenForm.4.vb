@@ -141,7 +141,7 @@ Partial Friend Class ScreenForm
         ' An index of zero or less means the name was not found in the user database.
         If CustomIndex <= 0 Then
             CustomText = "Could not find specified custom junction type in user database."
-            MsgBox(CustomText, MsgBoxStyle.Information, RENVEVIAAppName)
+            MsgBox(CustomText, MsgBoxStyle.Information, AFTAppName)
             LoadFlag = False
             Exit Sub
         End If
@@ -174,10 +174,10 @@ Partial Friend Class ScreenForm
 
         If CurrentValue = "Parent Junction Data" And CMB_SameAs.SelectedIndex = 0 Then
             '*** Copy data from this parent obj (it determine the Jct Type) ***
-            J = CMB_SameAs.RENVEVIAListSelectedValue
+            J = CMB_SameAs.AFTListSelectedValue
             CopyOtherJct(J, 0, True)
         Else
-            J = CMB_SameAs.RENVEVIAListSelectedValue
+            J = CMB_SameAs.AFTListSelectedValue
             PJobj = JctObj(J).Number
             If J = CurrentJctIndex Then Exit Sub
             CopyOtherJct(J, PJobj, False)

@@ -126,7 +126,7 @@ Partial Friend Class ScreenForm
 
 
             'Restricted Area Data
-            CMB_BaseAreaType.SelectedIndex = CMB_BaseAreaType.RENVEVIAListGetIndex(.BaseAreaType)
+            CMB_BaseAreaType.SelectedIndex = CMB_BaseAreaType.AFTListGetIndex(.BaseAreaType)
             ' A base area value and its units are loaded only for user-entered base area
             ' types. Transfer_Screen_Data stores 0 and "None" for all other types.
             If .BaseAreaType >= baseareaUserAbove Then
@@ -158,9 +158,9 @@ Partial Friend Class ScreenForm
                 End If
             Next I
             ' The select buttons are disabled when the constraint list is empty.
-            BTN_SelectConstraint_All.Enabled = LST_Constraints.RENVEVIAList.Count > 0
-            BTN_SelectConstraint_None.Enabled = LST_Constraints.RENVEVIAList.Count > 0
-            BTN_SelectConstraint_Invert.Enabled = LST_Constraints.RENVEVIAList.Count > 0
+            BTN_SelectConstraint_All.Enabled = LST_Constraints.AFTList.Count > 0
+            BTN_SelectConstraint_None.Enabled = LST_Constraints.AFTList.Count > 0
+            BTN_SelectConstraint_Invert.Enabled = LST_Constraints.AFTList.Count > 0
 
             'Optimization settings
             Call ClearOptions(FRM_Optimize)
@@ -232,13 +232,13 @@ Partial Friend Class ScreenForm
         Call CMB_StandardTypeScreens.BindStart()
         ' The order of these entries must equal the screentype enum values, because the type
         ' and SelectedIndex are converted into each other without a lookup.
-        CMB_StandardTypeScreens.RENVEVIAListAdd("Perforated Plate (Sharp-Edged)", screentypeStandardThinPlate)
-        CMB_StandardTypeScreens.RENVEVIAListAdd("Perforated Plate (Round-Edged)", screentypeThickRoundPlate)
-        CMB_StandardTypeScreens.RENVEVIAListAdd("Circular Wire Screen", screentypeResWireScreen)
-        CMB_StandardTypeScreens.RENVEVIAListAdd("Silk Thread Screen", screentypeResCrys)
+        CMB_StandardTypeScreens.AFTListAdd("Perforated Plate (Sharp-Edged)", screentypeStandardThinPlate)
+        CMB_StandardTypeScreens.AFTListAdd("Perforated Plate (Round-Edged)", screentypeThickRoundPlate)
+        CMB_StandardTypeScreens.AFTListAdd("Circular Wire Screen", screentypeResWireScreen)
+        CMB_StandardTypeScreens.AFTListAdd("Silk Thread Screen", screentypeResCrys)
         CMB_StandardTypeScreens.BindEnd()
 
-        CMB_StandardTypeScreens.SelectedIndex = CMB_StandardTypeScreens.RENVEVIAListGetIndex(screentypeStandardThinPlate)
+        CMB_StandardTypeScreens.SelectedIndex = CMB_StandardTypeScreens.AFTListGetIndex(screentypeStandardThinPlate)
     End Sub
     Private Sub Load_Units()
         If EXE_Mode Then On Error Resume Next
@@ -302,7 +302,7 @@ Partial Friend Class ScreenForm
         If I > 0 Then
             ' The parent entry goes at position 0, and the selection is cleared so it is not
             ' applied by default.
-            CMB_SameAs.RENVEVIAListInsert(0, "Parent Junction Data", I)
+            CMB_SameAs.AFTListInsert(0, "Parent Junction Data", I)
             CMB_SameAs.SelectedIndex = -1
         End If
 
@@ -415,7 +415,7 @@ Partial Friend Class ScreenForm
             End If
 
             .BaseAreaUnits = "None"
-            .BaseAreaType = CMB_BaseAreaType.RENVEVIAListSelectedValue()
+            .BaseAreaType = CMB_BaseAreaType.AFTListSelectedValue()
             ' With no selection, a negative value would be stored, so it falls back to
             ' baseareaNoneLocal.
             If .BaseAreaType < 0 Then .BaseAreaType = baseareaNoneLocal
@@ -489,7 +489,7 @@ Partial Friend Class ScreenForm
         With FormJctObj
             ' Alerts are rebuilt from the checked items, and every one is saved as version 2.
             .ClearAllDesignAlerts()
-            For Each TempAlertListItem As RENVEVIAListItem In LST_DesignAlerts.CheckedItems
+            For Each TempAlertListItem As AFTListItem In LST_DesignAlerts.CheckedItems
                 .AddDesignAlert(TempAlertListItem.Value, designAlertVersion2, objtypesEnum.objtypeJct)
             Next TempAlertListItem
         End With

@@ -91,7 +91,7 @@ Partial Friend Class ScreenForm
     ''' </summary>
     Private Sub LST_DesignAlerts_ItemCheck(ByVal sender As Object, ByVal e As System.Windows.Forms.ItemCheckEventArgs) Handles LST_DesignAlerts.ItemCheck
         If e.Index < 0 Then Exit Sub
-        Dim SetID As Integer = CType(LST_DesignAlerts.Items(e.Index), RENVEVIAListItem).Value
+        Dim SetID As Integer = CType(LST_DesignAlerts.Items(e.Index), AFTListItem).Value
         Dim booValue As Boolean = (e.NewValue <> 0)
         Dim intDesignAlertIndex As Integer = DesignAlertMgr.GetDAIndexFromSetID(SetID)
         If intDesignAlertIndex > 0 Then

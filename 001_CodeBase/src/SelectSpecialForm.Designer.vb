@@ -25,20 +25,20 @@ Partial Class SelectSpecialForm
 	Public ToolTip1 As System.Windows.Forms.ToolTip
 	Public WithEvents BTN_Deselect_Junctions As System.Windows.Forms.Button
 	Public WithEvents BTN_Select_Junctions As System.Windows.Forms.Button
-	Public WithEvents CMB_SelectionType As RENVEVIAComboBox
-	Public WithEvents CMB_SubSelectionType As RENVEVIAComboBox
+	Public WithEvents CMB_SelectionType As AFTComboBox
+	Public WithEvents CMB_SubSelectionType As AFTComboBox
 	Public WithEvents TXT_To As System.Windows.Forms.TextBox
 	Public WithEvents TXT_From As System.Windows.Forms.TextBox
     Public WithEvents BTN_Deselect_Pipes As System.Windows.Forms.Button
     Public WithEvents BTN_Select_Pipes As System.Windows.Forms.Button
-    Public WithEvents CMB_Units As RENVEVIAComboBox
+    Public WithEvents CMB_Units As AFTComboBox
     Public WithEvents BTN_OK As System.Windows.Forms.Button
     Public WithEvents OPT_DisplayPipes_All As System.Windows.Forms.RadioButton
     Public WithEvents OPT_DisplayPipes_Selected As System.Windows.Forms.RadioButton
     Public WithEvents BTN_SelectPipes_All As System.Windows.Forms.Button
     Public WithEvents BTN_SelectPipes_Invert As System.Windows.Forms.Button
     Public WithEvents BTN_SelectPipes_None As System.Windows.Forms.Button
-    Public WithEvents LST_ShowPipes As RENVEVIACheckedListBox
+    Public WithEvents LST_ShowPipes As AFTCheckedListBox
     Public WithEvents LBL_PipeCount As System.Windows.Forms.Label
     Public WithEvents FRA_ShowPipes As System.Windows.Forms.GroupBox
     Public WithEvents OPT_DisplayJcts_All As System.Windows.Forms.RadioButton
@@ -46,7 +46,7 @@ Partial Class SelectSpecialForm
     Public WithEvents BTN_SelectJcts_All As System.Windows.Forms.Button
     Public WithEvents BTN_SelectJcts_Invert As System.Windows.Forms.Button
     Public WithEvents BTN_SelectJcts_None As System.Windows.Forms.Button
-    Public WithEvents LST_ShowJcts As RENVEVIACheckedListBox
+    Public WithEvents LST_ShowJcts As AFTCheckedListBox
     Public WithEvents LBL_JctCount As System.Windows.Forms.Label
     Public WithEvents FRA_ShowJcts As System.Windows.Forms.GroupBox
     Public WithEvents BTN_Cancel As System.Windows.Forms.Button
@@ -79,13 +79,13 @@ Partial Class SelectSpecialForm
         Me.BTN_SelectPipes_All = New System.Windows.Forms.Button
         Me.BTN_SelectPipes_Invert = New System.Windows.Forms.Button
         Me.BTN_SelectPipes_None = New System.Windows.Forms.Button
-        Me.LST_ShowPipes = New RENVEVIACheckedListBox
+        Me.LST_ShowPipes = New AFTCheckedListBox
         Me.LBL_PipeCount = New System.Windows.Forms.Label
         Me.FRA_ShowJcts = New System.Windows.Forms.GroupBox
         Me.BTN_SelectJcts_All = New System.Windows.Forms.Button
         Me.BTN_SelectJcts_Invert = New System.Windows.Forms.Button
         Me.BTN_SelectJcts_None = New System.Windows.Forms.Button
-        Me.LST_ShowJcts = New RENVEVIACheckedListBox
+        Me.LST_ShowJcts = New AFTCheckedListBox
         Me.LBL_JctCount = New System.Windows.Forms.Label
         Me.BTN_Cancel = New System.Windows.Forms.Button
         Me.BTN_Help = New System.Windows.Forms.Button
@@ -95,9 +95,9 @@ Partial Class SelectSpecialForm
         Me.LBL_SubSelectionType = New System.Windows.Forms.Label
         Me.LBL_SelectionType = New System.Windows.Forms.Label
         Me.LBL_To = New System.Windows.Forms.Label
-        Me.CMB_SelectionType = New RENVEVIAComboBox
-        Me.CMB_SubSelectionType = New RENVEVIAComboBox
-        Me.CMB_Units = New RENVEVIAComboBox
+        Me.CMB_SelectionType = New AFTComboBox
+        Me.CMB_SubSelectionType = New AFTComboBox
+        Me.CMB_Units = New AFTComboBox
         Me.BTN_SetColors = New System.Windows.Forms.Button
         Me.LBL_PipeLineColor = New System.Windows.Forms.Label
         Me.LBL_PipeColor = New System.Windows.Forms.Label

@@ -140,9 +140,9 @@ Friend Class SelectSpecialForm
                 CommonControls.EnableControlsInContainer(Me, FRA_ShowJcts, False, False, True) 'Disable all objects in container
                 ' The option is removed only if already listed. Load adds it, so if this is set
                 ' before Load runs, the option stays.
-                Dim ListIndex As Integer = CMB_SelectionType.RENVEVIAListGetIndex(selectiontypeEnum.selectiontypeJctType) 'Remove junction type option
+                Dim ListIndex As Integer = CMB_SelectionType.AFTListGetIndex(selectiontypeEnum.selectiontypeJctType) 'Remove junction type option
                 If ListIndex >= 0 Then
-                    CMB_SelectionType.RENVEVIAList.RemoveAt(ListIndex)
+                    CMB_SelectionType.AFTList.RemoveAt(ListIndex)
                 End If
 
                 mvarAllowOnlyObjType = Value
@@ -323,11 +323,11 @@ Friend Class SelectSpecialForm
         ' below still updates.
         If Not LoadFlag Then
 
-            SelectionType = CMB_SelectionType.RENVEVIAListSelectedValue
+            SelectionType = CMB_SelectionType.AFTListSelectedValue
 
             If SelectionType = selectiontypeEnum.selectiontypePipeInputProps Then
 
-                SelectVal = CMB_SubSelectionType.RENVEVIAListSelectedValue
+                SelectVal = CMB_SubSelectionType.AFTListSelectedValue
                 Select Case SelectVal
                     Case subselectiontypeEnum.subselectionPipeID
                         Call SetRangeFieldsEnabled(True)
@@ -349,10 +349,10 @@ Friend Class SelectSpecialForm
 
                         With CMB_Units
                             .BindStart()
-                            .RENVEVIAListAdd("No Linking", pipelinktypeEnum.pipelinkNone)
-                            .RENVEVIAListAdd("Link Basis", pipelinktypeEnum.pipelinkBasis)
-                            .RENVEVIAListAdd("Linked to Another Pipe", pipelinktypeEnum.pipelinkLinked)
-                            .RENVEVIAListAdd("Dependent Design Link", pipelinktypeEnum.pipelinkDependent)
+                            .AFTListAdd("No Linking", pipelinktypeEnum.pipelinkNone)
+                            .AFTListAdd("Link Basis", pipelinktypeEnum.pipelinkBasis)
+                            .AFTListAdd("Linked to Another Pipe", pipelinktypeEnum.pipelinkLinked)
+                            .AFTListAdd("Dependent Design Link", pipelinktypeEnum.pipelinkDependent)
                             .BindEnd()
                             If .Enabled And .Visible Then .Focus()
                         End With
@@ -371,7 +371,7 @@ Friend Class SelectSpecialForm
                 End Select
 
             ElseIf SelectionType = selectiontypeEnum.selectiontypePipeOutputProps Then 'Pipe Output Properties
-                SelectVal = CMB_SubSelectionType.RENVEVIAListSelectedValue
+                SelectVal = CMB_SubSelectionType.AFTListSelectedValue
                 If SelectVal >= 0 Then
                     Call SetRangeFieldsEnabled(True)
                     ' Only a non-Nothing parameter sets the units and comment.
@@ -393,7 +393,7 @@ Friend Class SelectSpecialForm
 
             ElseIf SelectionType = selectiontypeEnum.selectiontypeJctOutputProps Then 'Junction Output Properties
 
-                SelectVal = CMB_SubSelectionType.RENVEVIAListSelectedValue
+                SelectVal = CMB_SubSelectionType.AFTListSelectedValue
                 If SelectVal >= 0 Then
                     Call SetRangeFieldsEnabled(True)
                     If COMPDATA.JctOutputParams(SelectVal).UsesUnits Then
@@ -412,7 +412,7 @@ Friend Class SelectSpecialForm
 
             ElseIf SelectionType = selectiontypeEnum.selectiontypeOptimization Then
 
-                SelectVal = CMB_SubSelectionType.RENVEVIAListSelectedValue
+                SelectVal = CMB_SubSelectionType.AFTListSelectedValue
 
                 Select Case SelectVal
                     Case subselectiontypeEnum.subselectionOptLevel
@@ -423,9 +423,9 @@ Friend Class SelectSpecialForm
                         Call SetThirdSelectionCombo("Sizing Level:")
                         With CMB_Units
                             .BindStart()
-                            .RENVEVIAListAdd("No Automated Sizing", level3subselectiontypeEnum.level3subselectionOptNotOptimized)
-                            .RENVEVIAListAdd(Optimization.GetOptimizationLevelText(2), level3subselectiontypeEnum.level3subselectionOptCostOnly)
-                            .RENVEVIAListAdd(Optimization.GetOptimizationLevelText(3), level3subselectiontypeEnum.level3subselectionOptInObjective)
+                            .AFTListAdd("No Automated Sizing", level3subselectiontypeEnum.level3subselectionOptNotOptimized)
+                            .AFTListAdd(Optimization.GetOptimizationLevelText(2), level3subselectiontypeEnum.level3subselectionOptCostOnly)
+                            .AFTListAdd(Optimization.GetOptimizationLevelText(3), level3subselectiontypeEnum.level3subselectionOptInObjective)
                             .BindEnd()
                             .SelectedIndex = 0
                             If .Enabled And .Visible Then .Focus()
@@ -453,13 +453,13 @@ Friend Class SelectSpecialForm
                             ' index.
                             If NumBasisPipeFound = 0 Then
                                 Call SetSelectButtonEnabled(False, False)
-                                .RENVEVIAListAdd("None Defined", -1)
+                                .AFTListAdd("None Defined", -1)
                             Else
                                 Call SetSelectButtonEnabled(True, False)
                                 ' BasisPipeIndexes is read from 1 to NumBasisPipeFound. Item
                                 ' values are PipeObj indexes, not pipe numbers.
                                 For i = 1 To NumBasisPipeFound
-                                    .RENVEVIAListAdd(PipeObj(BasisPipeIndexes(i)).NumberAndName(False, 3, False), BasisPipeIndexes(i))
+                                    .AFTListAdd(PipeObj(BasisPipeIndexes(i)).NumberAndName(False, 3, False), BasisPipeIndexes(i))
                                 Next i
                             End If
 
@@ -483,7 +483,7 @@ Friend Class SelectSpecialForm
                             ' Item values are 1-based set positions. SelectObjects reads the set
                             ' at that position and matches objects by its SetName.
                             For i = 1 To Optimization.PipeConstraints.NumConstraintSets
-                                .RENVEVIAListAdd(Optimization.PipeConstraints.ConstraintSet(i).SetName, i)
+                                .AFTListAdd(Optimization.PipeConstraints.ConstraintSet(i).SetName, i)
                             Next i
                             .BindEnd()
                             .SelectedIndex = 0
@@ -499,7 +499,7 @@ Friend Class SelectSpecialForm
                         With CMB_Units
                             .BindStart()
                             For i = 1 To Optimization.PumpConstraints.NumConstraintSets
-                                .RENVEVIAListAdd(Optimization.PumpConstraints.ConstraintSet(i).SetName, i)
+                                .AFTListAdd(Optimization.PumpConstraints.ConstraintSet(i).SetName, i)
                             Next i
                             .BindEnd()
                             .SelectedIndex = 0
@@ -513,7 +513,7 @@ Friend Class SelectSpecialForm
                         With CMB_Units
                             .BindStart()
                             For i = 1 To Optimization.CVConstraints.NumConstraintSets
-                                .RENVEVIAListAdd(Optimization.CVConstraints.ConstraintSet(i).SetName, i)
+                                .AFTListAdd(Optimization.CVConstraints.ConstraintSet(i).SetName, i)
                             Next i
                             .BindEnd()
                             .SelectedIndex = 0
@@ -529,7 +529,7 @@ Friend Class SelectSpecialForm
                         With CMB_Units
                             .BindStart()
                             For i = 1 To Optimization.JctConstraints.NumConstraintSets
-                                .RENVEVIAListAdd(Optimization.JctConstraints.ConstraintSet(i).SetName, i)
+                                .AFTListAdd(Optimization.JctConstraints.ConstraintSet(i).SetName, i)
                             Next i
                             .BindEnd()
                             .SelectedIndex = 0
@@ -544,7 +544,7 @@ Friend Class SelectSpecialForm
                         With CMB_Units
                             .BindStart()
                             For i = 1 To Optimization.NumberOfProjectPipeSizeRanges
-                                .RENVEVIAListAdd(Optimization.PipeSizeRange(i).Name, i)
+                                .AFTListAdd(Optimization.PipeSizeRange(i).Name, i)
                             Next i
                             .BindEnd()
                             .SelectedIndex = 0
@@ -587,7 +587,7 @@ Friend Class SelectSpecialForm
         Call SetSubTypeFieldsEnabled(False)
         Call SetSelectButtonEnabled(True, True) 'Turns on select/deselect buttons
 
-        Select Case CMB_SelectionType.RENVEVIAListSelectedValue
+        Select Case CMB_SelectionType.AFTListSelectedValue
             Case selectiontypeEnum.selectiontypeNumberRange 'Number Range
                 Call SetRangeFieldsEnabled(True, False)
                 LBL_Comment.Text = "Chooses objects within the number range specified in the From and To text boxes."
@@ -604,10 +604,10 @@ Friend Class SelectSpecialForm
                 'Add items into the Not Used combo
                 With CMB_SubSelectionType
                     .BindStart()
-                    .RENVEVIAListAdd("Pipe Inner Diameter", subselectiontypeEnum.subselectionPipeID)
-                    .RENVEVIAListAdd("Pipe Length", subselectiontypeEnum.subselectionPipeLength)
-                    .RENVEVIAListAdd("Pipe Material", subselectiontypeEnum.subselectionPipeMaterial)
-                    If IsAutomatedSizingUsedAny() Then .RENVEVIAListAdd("Pipe Linking", subselectiontypeEnum.subselectionPipeLinking)
+                    .AFTListAdd("Pipe Inner Diameter", subselectiontypeEnum.subselectionPipeID)
+                    .AFTListAdd("Pipe Length", subselectiontypeEnum.subselectionPipeLength)
+                    .AFTListAdd("Pipe Material", subselectiontypeEnum.subselectionPipeMaterial)
+                    If IsAutomatedSizingUsedAny() Then .AFTListAdd("Pipe Linking", subselectiontypeEnum.subselectionPipeLinking)
                     LoadFlag = False
                     'Done adding items, now close the combobox
                     .BindEnd()
@@ -636,7 +636,7 @@ Friend Class SelectSpecialForm
                             If PipeOutputParams(ParaID).Selected = False Then
                                 ' The item value is the ParamID itself. The sub-selection handler
                                 ' and GetPipeOutputVars use it to index PipeOutputParams.
-                                .RENVEVIAListAdd(PipeOutputParams(ParaID).OutputCtrlName, ParaID)
+                                .AFTListAdd(PipeOutputParams(ParaID).OutputCtrlName, ParaID)
                                 PipeOutputParams(ParaID).Selected = True
                             End If
                         End If
@@ -668,7 +668,7 @@ Friend Class SelectSpecialForm
                         ParaID = OutputData.DisplayOrderJct(i).ParamID
                         If JctOutputParams(ParaID).TextOnlyOutput = False Then
                             If JctOutputParams(ParaID).Selected = False Then
-                                .RENVEVIAListAdd(JctOutputParams(ParaID).OutputCtrlName, ParaID)
+                                .AFTListAdd(JctOutputParams(ParaID).OutputCtrlName, ParaID)
                                 JctOutputParams(ParaID).Selected = True
                             End If
                         End If
@@ -699,17 +699,17 @@ Friend Class SelectSpecialForm
                     With CMB_SubSelectionType
                         LoadFlag = True 'Prevents re-formatting change to comboboxes on CMB_SubSelectionType changed which is triggered by the bindstart/bindend properties
                         .BindStart()
-                        .RENVEVIAListAdd("Sizing Level", subselectiontypeEnum.subselectionOptLevel)
-                        .RENVEVIAListAdd("Pipe Link Groups", subselectiontypeEnum.subselectionPipeLinkSets)
-                        .RENVEVIAListAdd("Pipe Link Groups (no Dependent Design Case)", subselectiontypeEnum.subselectionPipeLinkSetsNoDDC)
+                        .AFTListAdd("Sizing Level", subselectiontypeEnum.subselectionOptLevel)
+                        .AFTListAdd("Pipe Link Groups", subselectiontypeEnum.subselectionPipeLinkSets)
+                        .AFTListAdd("Pipe Link Groups (no Dependent Design Case)", subselectiontypeEnum.subselectionPipeLinkSetsNoDDC)
                         ' Each constraint or range entry is added only when at least one set
                         ' exists. The later SelectedIndex = 0 on CMB_Units then always has an item
                         ' to select.
-                        If Optimization.PipeConstraints.NumConstraintSets > 0 Then .RENVEVIAListAdd("Pipe Constraint Sets", subselectiontypeEnum.subselectionPipeConstraints)
-                        If Optimization.PumpConstraints.NumConstraintSets > 0 Then .RENVEVIAListAdd("Compressor Constraint Sets", subselectiontypeEnum.subselectionPumpConstraints)
-                        If Optimization.CVConstraints.NumConstraintSets > 0 Then .RENVEVIAListAdd("Control Valve Constraint Sets", subselectiontypeEnum.subselectionCVConstraints)
-                        If Optimization.JctConstraints.NumConstraintSets > 0 Then .RENVEVIAListAdd("General Junction Constraint Sets", subselectiontypeEnum.subselectionGenJctConstraints)
-                        If Optimization.NumberOfProjectPipeSizeRanges > 0 Then .RENVEVIAListAdd("Pipe Range Sets", subselectiontypeEnum.subselectionPipeRangeSets)
+                        If Optimization.PipeConstraints.NumConstraintSets > 0 Then .AFTListAdd("Pipe Constraint Sets", subselectiontypeEnum.subselectionPipeConstraints)
+                        If Optimization.PumpConstraints.NumConstraintSets > 0 Then .AFTListAdd("Compressor Constraint Sets", subselectiontypeEnum.subselectionPumpConstraints)
+                        If Optimization.CVConstraints.NumConstraintSets > 0 Then .AFTListAdd("Control Valve Constraint Sets", subselectiontypeEnum.subselectionCVConstraints)
+                        If Optimization.JctConstraints.NumConstraintSets > 0 Then .AFTListAdd("General Junction Constraint Sets", subselectiontypeEnum.subselectionGenJctConstraints)
+                        If Optimization.NumberOfProjectPipeSizeRanges > 0 Then .AFTListAdd("Pipe Range Sets", subselectiontypeEnum.subselectionPipeRangeSets)
                         LoadFlag = False
                         .BindEnd()
                         .SelectedIndex = 0
@@ -724,7 +724,7 @@ Friend Class SelectSpecialForm
                 Call WkspGroups.FillGroupNameCombo(CMB_SubSelectionType, 0)
                 ' SelectedIndex is set only when a group exists. A group value of 0 makes
                 ' SelectObjects return without changes.
-                If CMB_SubSelectionType.RENVEVIAList.Count > 0 Then CMB_SubSelectionType.SelectedIndex = 0
+                If CMB_SubSelectionType.AFTList.Count > 0 Then CMB_SubSelectionType.SelectedIndex = 0
                 With CMB_SubSelectionType
                     If .Enabled And .Visible Then .Focus()
                 End With
@@ -784,25 +784,25 @@ Friend Class SelectSpecialForm
 
         With CMB_SelectionType
             .BindStart()
-            .RENVEVIAListAdd("Selected On Workspace", selectiontypeEnum.selectiontypeWorkspace)
-            .RENVEVIAListAdd("Closed In Model", selectiontypeEnum.selectiontypeModelClosed)
-            .RENVEVIAListAdd("Special Conditions Set", selectiontypeEnum.selectiontypeSpecialCond)
-            .RENVEVIAListAdd("Number Range", selectiontypeEnum.selectiontypeNumberRange)
-            .RENVEVIAListAdd("Junction Type", selectiontypeEnum.selectiontypeJctType)
-            .RENVEVIAListAdd("Pipe Input Properties", selectiontypeEnum.selectiontypePipeInputProps)
-            .RENVEVIAListAdd("Undefined Objects", selectiontypeEnum.selectiontypeUndefined)
-            .RENVEVIAListAdd("User-Colored Pipes", selectiontypeEnum.selectionTypeColoredPipes)
+            .AFTListAdd("Selected On Workspace", selectiontypeEnum.selectiontypeWorkspace)
+            .AFTListAdd("Closed In Model", selectiontypeEnum.selectiontypeModelClosed)
+            .AFTListAdd("Special Conditions Set", selectiontypeEnum.selectiontypeSpecialCond)
+            .AFTListAdd("Number Range", selectiontypeEnum.selectiontypeNumberRange)
+            .AFTListAdd("Junction Type", selectiontypeEnum.selectiontypeJctType)
+            .AFTListAdd("Pipe Input Properties", selectiontypeEnum.selectiontypePipeInputProps)
+            .AFTListAdd("Undefined Objects", selectiontypeEnum.selectiontypeUndefined)
+            .AFTListAdd("User-Colored Pipes", selectiontypeEnum.selectionTypeColoredPipes)
             ' Entries are added only when their data or licence applies, so list positions vary.
             ' Branching always uses the item's value.
-            If FORMMDI.gscAccess = gscAccessEnum.gscAccessUse Then .RENVEVIAListAdd("Used as Goal or Variable", selectiontypeEnum.selectiontypeUsedasGoalorVar)
-            If FORMMDI.AnalysisType = analysisTypeEnum.analysisTypeTransientXTS Then .RENVEVIAListAdd("Transient Data Exists", selectiontypeEnum.selectiontypeTransientDataExists)
+            If FORMMDI.gscAccess = gscAccessEnum.gscAccessUse Then .AFTListAdd("Used as Goal or Variable", selectiontypeEnum.selectiontypeUsedasGoalorVar)
+            If FORMMDI.AnalysisType = analysisTypeEnum.analysisTypeTransientXTS Then .AFTListAdd("Transient Data Exists", selectiontypeEnum.selectiontypeTransientDataExists)
             If OutputData.IsThereOutput Then
-                .RENVEVIAListAdd("Pipe Output Properties", selectiontypeEnum.selectiontypePipeOutputProps)
-                .RENVEVIAListAdd("Junction Output Properties", selectiontypeEnum.selectiontypeJctOutputProps)
+                .AFTListAdd("Pipe Output Properties", selectiontypeEnum.selectiontypePipeOutputProps)
+                .AFTListAdd("Junction Output Properties", selectiontypeEnum.selectiontypeJctOutputProps)
             End If
-            If IsAutomatedSizingUsedAny() Then .RENVEVIAListAdd("Sizing Parameters", selectiontypeEnum.selectiontypeOptimization)
-            If Bookmarks.NumBookmarks > 0 Then .RENVEVIAListAdd("Set As Bookmarks", selectiontypeEnum.selectiontypeBookmarks)
-            If WkspGroups.NumGroups > 0 Then .RENVEVIAListAdd("Groups", selectiontypeEnum.selectiontypeGroups)
+            If IsAutomatedSizingUsedAny() Then .AFTListAdd("Sizing Parameters", selectiontypeEnum.selectiontypeOptimization)
+            If Bookmarks.NumBookmarks > 0 Then .AFTListAdd("Set As Bookmarks", selectiontypeEnum.selectiontypeBookmarks)
+            If WkspGroups.NumGroups > 0 Then .AFTListAdd("Groups", selectiontypeEnum.selectiontypeGroups)
 
             .BindEnd()
             ' This fires CMB_SelectionType_SelectedIndexChanged, which sets up the fields for the
@@ -867,7 +867,7 @@ Friend Class SelectSpecialForm
 
         If CMB_SelectionType.SelectedIndex < 0 Then Exit Sub
 
-        SelectSubType = CMB_SelectionType.RENVEVIAListSelectedValue
+        SelectSubType = CMB_SelectionType.AFTListSelectedValue
 
         Select Case SelectSubType
 
@@ -879,7 +879,7 @@ Friend Class SelectSpecialForm
 
             Case selectiontypeEnum.selectiontypePipeInputProps
                 'Gets Pipe ID; Pipe Length
-                SelectSubTypeValue = CMB_SubSelectionType.RENVEVIAListSelectedValue
+                SelectSubTypeValue = CMB_SubSelectionType.AFTListSelectedValue
                 Select Case SelectSubTypeValue
                     Case subselectiontypeEnum.subselectionPipeID, subselectiontypeEnum.subselectionPipeLength
                         Buf = TXT_From.Text
@@ -889,12 +889,12 @@ Friend Class SelectSpecialForm
                         UnitsVal = Trim(CMB_Units.Text)
 
                     Case subselectiontypeEnum.subselectionPipeLinking
-                        pipelinktype = CMB_Units.RENVEVIAListSelectedValue
+                        pipelinktype = CMB_Units.AFTListSelectedValue
                         If pipelinktype = 0 Then Exit Sub
 
                     Case subselectiontypeEnum.subselectionPipeMaterial 'Pipe Materials
 
-                        pipelinktype = CMB_Units.RENVEVIAListSelectedValue
+                        pipelinktype = CMB_Units.AFTListSelectedValue
                         ' A value of 0, or the "(User Specified)" entry, maps to the name "None".
                         ' Any other value indexes PipeMaterialList. pipelinktype is reused here as
                         ' that index, and matching at the pipe loop is by exact name.
@@ -907,7 +907,7 @@ Friend Class SelectSpecialForm
                 End Select
 
             Case selectiontypeEnum.selectiontypePipeOutputProps 'Pipe Output Properties
-                SelectSubTypeValue = CMB_SubSelectionType.RENVEVIAListSelectedValue
+                SelectSubTypeValue = CMB_SubSelectionType.AFTListSelectedValue
                 Buf = TXT_From.Text
                 IDMin = CSingle(Buf, False, False)
                 Buf = TXT_To.Text
@@ -915,7 +915,7 @@ Friend Class SelectSpecialForm
                 UnitsVal = Trim(CMB_Units.Text)
 
             Case selectiontypeEnum.selectiontypeJctOutputProps 'Junction Output Properties
-                SelectSubTypeValue = CMB_SubSelectionType.RENVEVIAListSelectedValue
+                SelectSubTypeValue = CMB_SubSelectionType.AFTListSelectedValue
                 Buf = TXT_From.Text
                 IDMin = CSingle(Buf, False, False)
                 Buf = TXT_To.Text
@@ -923,7 +923,7 @@ Friend Class SelectSpecialForm
                 UnitsVal = Trim(CMB_Units.Text)
 
             Case selectiontypeEnum.selectiontypeJctType
-                JctType = CMB_SubSelectionType.RENVEVIAListSelectedValue
+                JctType = CMB_SubSelectionType.AFTListSelectedValue
                 ' A value of 0 matches every junction whose JctType lies in 1..29. Any other value
                 ' matches that single type only.
                 If JctType = 0 Then
@@ -935,8 +935,8 @@ Friend Class SelectSpecialForm
                 End If
 
             Case selectiontypeEnum.selectiontypeOptimization
-                SelectSubTypeValue = CMB_SubSelectionType.RENVEVIAListSelectedValue
-                Dim SelectionVal As Integer = CMB_Units.RENVEVIAListSelectedValue
+                SelectSubTypeValue = CMB_SubSelectionType.AFTListSelectedValue
+                Dim SelectionVal As Integer = CMB_Units.AFTListSelectedValue
                 Select Case SelectSubTypeValue
                     Case subselectiontypeEnum.subselectionOptLevel
                         JctOptLevel = SelectionVal
@@ -975,7 +975,7 @@ Friend Class SelectSpecialForm
                 End Select
 
             Case selectiontypeEnum.selectiontypeGroups
-                GroupIndex = CMB_SubSelectionType.RENVEVIAListSelectedValue
+                GroupIndex = CMB_SubSelectionType.AFTListSelectedValue
                 ' Returns before either list is touched.
                 If GroupIndex = 0 Then Exit Sub
 
@@ -995,12 +995,12 @@ Friend Class SelectSpecialForm
                     Call GetPipeOutputVars(PipeOutputValues, SelectSubTypeValue, UnitsVal, SortMethodCode, False, True, -1, False, 3) 'get values - in named units
                 End If
 
-                For i = 0 To .RENVEVIAList.Count - 1
+                For i = 0 To .AFTList.Count - 1
                     ' i is the row in the list and j is the object index stored as the item's
                     ' value. They differ whenever the list holds only some pipes, for example
                     ' after the Selected-only view has removed unchecked rows. All property reads
                     ' go through j and all checking goes through i.
-                    j = LST_ShowPipes.RENVEVIAList(i).Value 'Grab Value from ListBox to see which pipe it is
+                    j = LST_ShowPipes.AFTList(i).Value 'Grab Value from ListBox to see which pipe it is
                     With PipeObj(j)
                         Select Case SelectSubType
                             Case selectiontypeEnum.selectiontypeWorkspace
@@ -1189,9 +1189,9 @@ Friend Class SelectSpecialForm
                     Call GetJctOutputVars(PipeOutputValues, SelectSubTypeValue, UnitsVal, SortMethodCode, True, -1, False, 3) 'get values - in named units
                 End If
 
-                For i = 0 To .RENVEVIAList.Count - 1
+                For i = 0 To .AFTList.Count - 1
 
-                    j = LST_ShowJcts.RENVEVIAList(i).Value() 'Grab Value from ListBox to see which jct it is
+                    j = LST_ShowJcts.AFTList(i).Value() 'Grab Value from ListBox to see which jct it is
                     With JctObj(j)
                         Select Case SelectSubType
 
@@ -1394,14 +1394,14 @@ Friend Class SelectSpecialForm
     ''' would lose the checks.
     ''' </summary>
     Private Sub LoadPipesIntoListAndSelect()
-        Dim SelList As System.Collections.Generic.List(Of RENVEVIAListItem)
+        Dim SelList As System.Collections.Generic.List(Of AFTListItem)
         Dim ListCount As Integer
 
         If EXE_Mode Then On Error Resume Next
         ' Returns while the sub-selection combo is loading or when there are no pipes.
         If LoadFlag Or MaxPipeIndex = 0 Then Exit Sub 'exit if called too early in form constructions
 
-        ListCount = LST_ShowPipes.RENVEVIAList.Count
+        ListCount = LST_ShowPipes.AFTList.Count
 
         'Save checked items from the form
         SelList = SaveCheckedItemsInList(LST_ShowPipes)
@@ -1417,14 +1417,14 @@ Friend Class SelectSpecialForm
     End Sub
 
     Private Sub LoadJctsIntoListAndSelect()
-        Dim SelList As System.Collections.Generic.List(Of RENVEVIAListItem)
+        Dim SelList As System.Collections.Generic.List(Of AFTListItem)
         Dim ListCount As Integer
 
         If EXE_Mode Then On Error Resume Next
         ' Returns while the sub-selection combo is loading or when there are no junctions.
         If LoadFlag Or MaxJctIndex = 0 Then Exit Sub 'exit if called too early in form constructions
 
-        ListCount = LST_ShowJcts.RENVEVIAList.Count
+        ListCount = LST_ShowJcts.AFTList.Count
 
         'Save checked items from the form
         SelList = SaveCheckedItemsInList(LST_ShowJcts)
@@ -1482,7 +1482,7 @@ Friend Class SelectSpecialForm
         TempSelect = -1
         With LST_ShowJcts
             .Visible = False
-            For i = 0 To .RENVEVIAList.Count - 1
+            For i = 0 To .AFTList.Count - 1
                 .SetItemChecked(i, TempSelect)
             Next i
             .SelectedIndex = -1
@@ -1499,7 +1499,7 @@ Friend Class SelectSpecialForm
         TempSelect = -1
         With LST_ShowJcts
             .Visible = False
-            For i = 0 To .RENVEVIAList.Count - 1
+            For i = 0 To .AFTList.Count - 1
                 ' GetItemChecked gives a Boolean, and Xor with -1 flips it. True (-1) Xor -1 gives
                 ' 0, which unchecks. False (0) Xor -1 gives -1, which checks. Under Option Strict
                 ' Off the Integer result converts back to Boolean for SetItemChecked.
@@ -1519,7 +1519,7 @@ Friend Class SelectSpecialForm
         TempSelect = 0
         With LST_ShowJcts
             .Visible = False
-            For i = 0 To .RENVEVIAList.Count - 1
+            For i = 0 To .AFTList.Count - 1
                 .SetItemChecked(i, TempSelect)
             Next i
             .SelectedIndex = -1
@@ -1536,7 +1536,7 @@ Friend Class SelectSpecialForm
         TempSelect = -1
         With LST_ShowPipes
             .Visible = False
-            For i = 0 To .RENVEVIAList.Count - 1
+            For i = 0 To .AFTList.Count - 1
                 .SetItemChecked(i, TempSelect)
             Next i
             .SelectedIndex = -1
@@ -1554,7 +1554,7 @@ Friend Class SelectSpecialForm
         TempSelect = -1
         With LST_ShowPipes
             .Visible = False
-            For i = 0 To .RENVEVIAList.Count - 1
+            For i = 0 To .AFTList.Count - 1
                 ' Same flip as the junction Invert button: True (-1) Xor -1 is 0, and False (0)
                 ' Xor -1 is -1.
                 .SetItemChecked(i, .GetItemChecked(i) Xor TempSelect)
@@ -1575,7 +1575,7 @@ Friend Class SelectSpecialForm
         TempSelect = 0
         With LST_ShowPipes
             .Visible = False
-            For i = 0 To .RENVEVIAList.Count - 1
+            For i = 0 To .AFTList.Count - 1
                 .SetItemChecked(i, TempSelect)
             Next i
             .SelectedIndex = -1

@@ -19,13 +19,13 @@
 	Public ToolTip1 As System.Windows.Forms.ToolTip
 	Public WithEvents BTN_Help As System.Windows.Forms.Button
 	Public WithEvents BTN_Show As System.Windows.Forms.Button
-	Public WithEvents LST_DBSections As RENVEVIAListBox
+	Public WithEvents LST_DBSections As AFTListBox
 	Public WithEvents BTN_SelectDB_All As System.Windows.Forms.Button
 	Public WithEvents BTN_SelectDB_None As System.Windows.Forms.Button
 	Public WithEvents BTN_Print As System.Windows.Forms.Button
 	Public WithEvents BTN_Close As System.Windows.Forms.Button
 	Public WithEvents BTN_Select As System.Windows.Forms.Button
-	Public WithEvents LST_DBItems As RENVEVIAListBox
+	Public WithEvents LST_DBItems As AFTListBox
 	Public WithEvents LBL_DBFileName As System.Windows.Forms.Label
 	Public WithEvents LBL_DBName As System.Windows.Forms.Label
 	'NOTE: The following procedure is required by the Windows Form Designer
@@ -36,13 +36,13 @@
         Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
         Me.BTN_Help = New System.Windows.Forms.Button()
         Me.BTN_Show = New System.Windows.Forms.Button()
-        Me.LST_DBSections = New CodeBase.RENVEVIAListBox()
+        Me.LST_DBSections = New CodeBase.AFTListBox()
         Me.BTN_SelectDB_All = New System.Windows.Forms.Button()
         Me.BTN_SelectDB_None = New System.Windows.Forms.Button()
         Me.BTN_Print = New System.Windows.Forms.Button()
         Me.BTN_Close = New System.Windows.Forms.Button()
         Me.BTN_Select = New System.Windows.Forms.Button()
-        Me.LST_DBItems = New CodeBase.RENVEVIAListBox()
+        Me.LST_DBItems = New CodeBase.AFTListBox()
         Me.LBL_DBFileName = New System.Windows.Forms.Label()
         Me.LBL_DBName = New System.Windows.Forms.Label()
         Me.SuspendLayout()

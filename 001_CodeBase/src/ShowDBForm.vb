@@ -42,12 +42,12 @@ Friend Class ShowDBForm
 		End With
 		' With no sections, a placeholder row is added and deselected, and every action that works
 		' on sections is disabled so nothing acts on the placeholder.
-		If LST_DBSections.RENVEVIAList.Count = 0 Then
+		If LST_DBSections.AFTList.Count = 0 Then
 			BTN_SelectDB_All.Enabled = False
 			BTN_SelectDB_None.Enabled = False
 			BTN_Show.Enabled = False
 			BTN_Print.Enabled = False
-			LST_DBSections.RENVEVIAListAdd("There are no sections in this database.")
+			LST_DBSections.AFTListAdd("There are no sections in this database.")
 			LST_DBSections.SelectedItems.Clear()
 		End If
 	End Sub
@@ -100,8 +100,8 @@ Friend Class ShowDBForm
 		End If
 		LST_DBItems.BindStart()
 		Dim TempFileName As String = GetTempFileName(CPathObj.pathtypeEnum.pathtypeLocalDBConnect)
-		For Index As Integer = 0 To LST_DBSections.RENVEVIAList.Count - 1
-			SectIndex = LST_DBSections.RENVEVIAList.Item(Index).Value
+		For Index As Integer = 0 To LST_DBSections.AFTList.Count - 1
+			SectIndex = LST_DBSections.AFTList.Item(Index).Value
 			' A stored value of 0 falls back to the row position as the section number.
 			If SectIndex = 0 Then
 				SectIndex = Index
@@ -114,7 +114,7 @@ Friend Class ShowDBForm
 					Do Until EOF(RC)
 						Temp = LineInput(RC)
 						Temp = Trim(Temp)
-                        LST_DBItems.RENVEVIAListAdd(Temp, -1)
+                        LST_DBItems.AFTListAdd(Temp, -1)
                     Loop
 					FileClose(RC)
 					' The temp file is deleted after each section, so a later section whose copy
@@ -127,8 +127,8 @@ Friend Class ShowDBForm
 		LST_DBItems.BindEnd()
 		' The placeholder is added after BindEnd, so the count only reflects entries read from the
 		' sections.
-		If LST_DBItems.RENVEVIAList.Count = 0 Then
-			LST_DBItems.RENVEVIAListAdd("Empty", -1)
+		If LST_DBItems.AFTList.Count = 0 Then
+			LST_DBItems.AFTListAdd("Empty", -1)
 		End If
 	End Sub
 

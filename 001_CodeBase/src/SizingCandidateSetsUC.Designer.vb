@@ -42,7 +42,7 @@ Partial Class SizingCandidateSetsUC
         Me.FRM_DefineSets_ButtonsBottom = New System.Windows.Forms.Panel()
         Me.OPT_CandidateSets_All = New System.Windows.Forms.RadioButton()
         Me.OPT_CandidateSets_CollapseAll = New System.Windows.Forms.RadioButton()
-        Me.FRM_DefineSets_ButtonsTop = New CodeBase.RENVEVIAPanel()
+        Me.FRM_DefineSets_ButtonsTop = New CodeBase.AFTPanel()
         Me.BTN_LoadSets = New System.Windows.Forms.Button()
         Me.BTN_NewSet = New System.Windows.Forms.Button()
         Me.BTN_RenameSet = New System.Windows.Forms.Button()
@@ -360,7 +360,7 @@ Partial Class SizingCandidateSetsUC
         Me.FRM_DefineSets_ButtonsTop.Controls.Add(Me.BTN_DeleteSet)
         Me.FRM_DefineSets_ButtonsTop.Controls.Add(Me.BTN_EditSet)
         Me.FRM_DefineSets_ButtonsTop.Dock = System.Windows.Forms.DockStyle.Top
-        Me.FRM_DefineSets_ButtonsTop.FrameStyle = CodeBase.RENVEVIAPanel.FrameStyleEnum.FixedSingle
+        Me.FRM_DefineSets_ButtonsTop.FrameStyle = CodeBase.AFTPanel.FrameStyleEnum.FixedSingle
         Me.FRM_DefineSets_ButtonsTop.GradientAngle = 90.0!
         Me.FRM_DefineSets_ButtonsTop.GradientButtonHoverDark = System.Drawing.SystemColors.Control
         Me.FRM_DefineSets_ButtonsTop.GradientButtonHoverLight = System.Drawing.SystemColors.Control
@@ -530,7 +530,7 @@ Partial Class SizingCandidateSetsUC
     Friend WithEvents SPL_CandidateSets As System.Windows.Forms.Splitter
     Friend WithEvents PNL_DefineSets As CodeBase.RENVEVIAPanelXpand
     Friend WithEvents PNL_DRDefineControls As System.Windows.Forms.Panel
-    Friend WithEvents FRM_DefineSets_ButtonsTop As CodeBase.RENVEVIAPanel
+    Friend WithEvents FRM_DefineSets_ButtonsTop As CodeBase.AFTPanel
     Public WithEvents BTN_NewSet As System.Windows.Forms.Button
     Public WithEvents BTN_RenameSet As System.Windows.Forms.Button
     Public WithEvents BTN_SaveSets As System.Windows.Forms.Button

@@ -95,9 +95,9 @@ Public Class SizingCandidateSetsUC
                         Else
                             NewPipeList = "This pipe size range is being used by " & UseByPipeCount & " pipes."
                         End If
-                        .RENVEVIAListAdd(NewPipeList)
-                        .RENVEVIAListAdd("If you delete this pipe size range set, the pipes listed below will lose their pipe size range data.")
-                        .RENVEVIAListAdd("")
+                        .AFTListAdd(NewPipeList)
+                        .AFTListAdd("If you delete this pipe size range set, the pipes listed below will lose their pipe size range data.")
+                        .AFTListAdd("")
                     End With
                     .ShowOKCancelWithArray(UsedByPipeList, UseByPipeCount, False)
                 Else
@@ -167,7 +167,7 @@ Public Class SizingCandidateSetsUC
             MsgText = "The following error occurred while opening data file:" & vbCrLf & vbCrLf
             MsgText = MsgText & Space(6) & CMDialogErrorCheck(Err.Number)
             Beep()
-            MsgBox(MsgText, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+            MsgBox(MsgText, MsgBoxStyle.Exclamation, AFTAppName)
             Exit Sub
         End If
 
@@ -182,7 +182,7 @@ Public Class SizingCandidateSetsUC
         If ReadError <> 0 Then
             'Show invalid file error message
             Beep()
-            MsgBox("This is not a valid Candidate Set file", MsgBoxStyle.Exclamation, RENVEVIAAppName)
+            MsgBox("This is not a valid Candidate Set file", MsgBoxStyle.Exclamation, AFTAppName)
             NewFileClose(FileNumber, Nothing, Nothing, Nothing, Nothing)
             Exit Sub
         End If
@@ -264,7 +264,7 @@ Public Class SizingCandidateSetsUC
             MsgText = "The following error occurred while saving data:" & vbCrLf & vbCrLf
             MsgText = MsgText & Space(6) & CMDialogErrorCheck(Err.Number)
             Beep()
-            MsgBox(MsgText, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+            MsgBox(MsgText, MsgBoxStyle.Exclamation, AFTAppName)
             Exit Sub
         End If
 
@@ -284,7 +284,7 @@ Public Class SizingCandidateSetsUC
         ' Output mode replaces any existing file; the save dialog has already asked about
         ' overwriting.
         FileOpen(FileNumber, FORMMDI.CMDialogSave.FileName, OpenMode.Output)
-        PrintLine(FileNumber, RENVEVIAAppNameVer & " Pipe Candidate Set")
+        PrintLine(FileNumber, AFTAppNameVer & " Pipe Candidate Set")
 
         SavePipeOptParameters(FileNumber, I, J, 0, 0)
 
@@ -845,7 +845,7 @@ Public Class SizingCandidateSetsUC
                     Case Else
                         Continue For
                 End Select
-                .CMB_PipeMaterials.RENVEVIAListAdd(PipeMaterialList(I).Name, I)
+                .CMB_PipeMaterials.AFTListAdd(PipeMaterialList(I).Name, I)
             Next I
             .CMB_PipeMaterials.BindEnd()
             ' Starts on the first listed material.
@@ -1055,11 +1055,11 @@ Public Class SizingCandidateSetsUC
                     Case Else
                         Continue For
                 End Select
-                .CMB_PipeMaterials.RENVEVIAListAdd(PipeMaterialList(I).Name, I)
+                .CMB_PipeMaterials.AFTListAdd(PipeMaterialList(I).Name, I)
             Next I
             .CMB_PipeMaterials.BindEnd()
             ' Selects the set's current material by name.
-            .CMB_PipeMaterials.RENVEVIAListSetSelectedItem(PipeMaterialName, True)
+            .CMB_PipeMaterials.AFTListSetSelectedItem(PipeMaterialName, True)
 
             .MaterialName = PipeMaterialName
             .PreviousMaterialName = PipeMaterialName
@@ -1070,7 +1070,7 @@ Public Class SizingCandidateSetsUC
                 PipeID = CUSTOM.GetMaterialID_Feet(PipeMaterialName, PipeSet.MSize, PipeSet.MType)
                 ' Item data is the ID scaled by 10000 and rounded to an integer. Example: "0.8333"
                 ' becomes 8333.
-                .LST_PipeDataSet.RENVEVIAListAdd(PipeSet.MSize & ", " & PipeSet.MType, CInt(PipeID * 10000))
+                .LST_PipeDataSet.AFTListAdd(PipeSet.MSize & ", " & PipeSet.MType, CInt(PipeID * 10000))
             Next I
             .LST_PipeDataSet.BindEnd()
 

@@ -19,7 +19,7 @@ Partial Public Class SizingComSizeGroupUC
 
         'check that there are pipes for this custom size group
         If GlobalMod.MaxPipeIndex + GlobalMod.MaxJctIndex = 0 Then
-            MsgBox("There are no pipes or junctions for a group.", MsgBoxStyle.Exclamation, GlobalMod.RENVEVIAAppName)
+            MsgBox("There are no pipes or junctions for a group.", MsgBoxStyle.Exclamation, GlobalMod.AFTAppName)
             Exit Sub
         End If
 

@@ -30,7 +30,7 @@ Partial Class SizingConfigPanelForm
         Me.TileGroup3 = New DevExpress.XtraEditors.TileGroup()
         Me.SBR = New C1.Win.C1Ribbon.C1StatusBar()
         Me.SBR_Text = New C1.Win.C1Ribbon.RibbonLabel()
-        Me.PNL_SizingButtonControl = New RENVEVIAPanel()
+        Me.PNL_SizingButtonControl = New AFTPanel()
         Me.SCL_SizingButtons = New DevExpress.XtraEditors.XtraScrollableControl()
         Me.PNL_SizingButtonPanel = New DevExpress.XtraBars.Docking2010.WindowsUIButtonPanel()
         Me.BTN_ButtonPanelLeft = New System.Windows.Forms.Button()
@@ -186,7 +186,7 @@ Partial Class SizingConfigPanelForm
 
   End Sub
   Friend WithEvents SplitContainerControl1 As DevExpress.XtraEditors.SplitContainerControl
-	Friend WithEvents PNL_SizingButtonControl As RENVEVIAPanel
+	Friend WithEvents PNL_SizingButtonControl As AFTPanel
 	Friend WithEvents SCL_SizingButtons As DevExpress.XtraEditors.XtraScrollableControl
 	Friend WithEvents PNL_SizingButtonPanel As DevExpress.XtraBars.Docking2010.WindowsUIButtonPanel
 	Friend WithEvents BTN_ButtonPanelLeft As System.Windows.Forms.Button

@@ -16,8 +16,8 @@ Partial Class SizingConfigPanel_Form
     Friend WithEvents Button1 As System.Windows.Forms.Button
     Friend WithEvents BTN_SizingLevel As System.Windows.Forms.Button
     Friend WithEvents BTN_Lock As DevExpress.XtraBars.BarButtonItem
-    Friend WithEvents BTN_Undo As CodeBase.RENVEVIABarButtonItem
-    Friend WithEvents BTN_Redo As CodeBase.RENVEVIABarButtonItem
+    Friend WithEvents BTN_Undo As CodeBase.AFTBarButtonItem
+    Friend WithEvents BTN_Redo As CodeBase.AFTBarButtonItem
     Friend WithEvents MNU_Undo As DevExpress.XtraBars.PopupMenu
     Friend WithEvents MNU_Redo As DevExpress.XtraBars.PopupMenu
 
@@ -322,7 +322,7 @@ Partial Class SizingConfigPanel_Form
     ''' passes the chosen menu entry's UserData, while the toolbar buttons pass 1.
     ''' </summary>
     Friend Sub MNU_Undo_SubItemClick(ByVal o As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs)
-        Dim SelectedSubItem As RENVEVIABarButtonItem = e.Item
+        Dim SelectedSubItem As AFTBarButtonItem = e.Item
 
         If CurrentButton = sizingpanelButtonsEnum.sizingpanelSizeCostAssignments Then
             Dim matches() As Control = SplitContainerControl1.Panel1.Controls.Find("SizingCostAssignments_UC", True)
@@ -335,7 +335,7 @@ Partial Class SizingConfigPanel_Form
     End Sub
 
     Friend Sub MNU_Redo_SubItemClick(ByVal o As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs)
-        Dim SelectedSubItem As RENVEVIABarButtonItem = e.Item
+        Dim SelectedSubItem As AFTBarButtonItem = e.Item
 
         If CurrentButton = sizingpanelButtonsEnum.sizingpanelSizeCostAssignments Then
             Dim matches() As Control = SplitContainerControl1.Panel1.Controls.Find("SizingCostAssignments_UC", True)

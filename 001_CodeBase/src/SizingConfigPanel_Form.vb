@@ -34,7 +34,7 @@ Partial Friend Class SizingConfigPanel_Form
     Private SuppressNavGroupResize As Boolean
 
     Friend WithEvents SplitContainerControl1 As DevExpress.XtraEditors.SplitContainerControl
-    Friend WithEvents PNL_SizingButtonControl As CodeBase.RENVEVIAPanel
+    Friend WithEvents PNL_SizingButtonControl As CodeBase.AFTPanel
     Friend WithEvents PNL_SizingButtonPanel As DevExpress.XtraBars.Docking2010.WindowsUIButtonPanel
     Friend WithEvents LBL_DescriptionTextHTML As DevExpress.XtraEditors.LabelControl
     Friend WithEvents BTN_DockTop As System.Windows.Forms.Button

@@ -99,7 +99,7 @@ GetNewName:
                 If ReturnCode = 1 Then
                     ' New name exists.
                     System.Windows.Forms.Cursor.Current = Cursors.Default
-                    MsgBox("That group name already exists. Please enter a new name.", MsgBoxStyle.Exclamation, RENVEVIAAppName)
+                    MsgBox("That group name already exists. Please enter a new name.", MsgBoxStyle.Exclamation, AFTAppName)
                     ' Lets the user try again with a new name.
                     GoTo GetNewName
                 ElseIf ReturnCode = 3 Then
@@ -107,7 +107,7 @@ GetNewName:
                     GoTo GetNewNameDone
                 ElseIf ReturnCode > 1 Then
                     System.Windows.Forms.Cursor.Current = Cursors.Default
-                    MsgBox("Error renaming group.", MsgBoxStyle.Exclamation, RENVEVIAAppName)
+                    MsgBox("Error renaming group.", MsgBoxStyle.Exclamation, AFTAppName)
                     GoTo GetNewNameDone
                 End If
 
@@ -178,7 +178,7 @@ GetNewName:
                         If AllGroupName = "Delete All" Then
                             ' Group name is to delete all groups.
                             Msg = "Are you sure you want to delete all " & "common size groups?"
-                            ButtonPressed = MsgBox(Msg, MsgBoxStyle.YesNo + MsgBoxStyle.Question, RENVEVIAAppName)
+                            ButtonPressed = MsgBox(Msg, MsgBoxStyle.YesNo + MsgBoxStyle.Question, AFTAppName)
                             If ButtonPressed = MsgBoxResult.No Then
                                 GoTo DeleteGroupDone
                             End If
@@ -225,7 +225,7 @@ GetNewName:
                         Else
                             ' Ask to delete single group.
                             Msg = "Are you sure you want to delete the common size group " & AllGroupName & "?"
-                            ButtonPressed = MsgBox(Msg, MsgBoxStyle.YesNo + MsgBoxStyle.Question, RENVEVIAAppName)
+                            ButtonPressed = MsgBox(Msg, MsgBoxStyle.YesNo + MsgBoxStyle.Question, AFTAppName)
                             If ButtonPressed = MsgBoxResult.No Then
                                 GoTo DeleteGroupDone
                             End If
@@ -270,7 +270,7 @@ GetNewName:
 
                         If AllGroupName = "Delete All" Then
                             Msg = "Are you sure you want to delete all " & "maximum cost groups?"
-                            ButtonPressed = MsgBox(Msg, MsgBoxStyle.YesNo + MsgBoxStyle.Question, RENVEVIAAppName)
+                            ButtonPressed = MsgBox(Msg, MsgBoxStyle.YesNo + MsgBoxStyle.Question, AFTAppName)
                             If ButtonPressed = MsgBoxResult.No Then
                                 GoTo DeleteGroupDone
                             End If
@@ -319,7 +319,7 @@ GetNewName:
                             End With
                         Else
                             Msg = "Are you sure you want to delete the maximum cost group " & AllGroupName & "?"
-                            ButtonPressed = MsgBox(Msg, MsgBoxStyle.YesNo + MsgBoxStyle.Question, RENVEVIAAppName)
+                            ButtonPressed = MsgBox(Msg, MsgBoxStyle.YesNo + MsgBoxStyle.Question, AFTAppName)
                             If ButtonPressed = MsgBoxResult.No Then
                                 GoTo DeleteGroupDone
                             End If

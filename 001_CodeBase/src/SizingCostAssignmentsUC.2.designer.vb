@@ -30,9 +30,9 @@ Partial Class SizingCostAssignmentsUC
     Friend WithEvents mDoNotSizeInclude As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mDoNotSizeNotInclude As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents CMB_CostGroupEditor As System.Windows.Forms.ComboBox
-    Friend WithEvents Panel1 As RENVEVIAPanel
-    Friend WithEvents pnlHeader As RENVEVIAPanel
-    Friend WithEvents FRM_CostAssignmentButtons As RENVEVIAPanel
+    Friend WithEvents Panel1 As AFTPanel
+    Friend WithEvents pnlHeader As AFTPanel
+    Friend WithEvents FRM_CostAssignmentButtons As AFTPanel
     Public WithEvents BTN_NewGroup As System.Windows.Forms.Button
     Public WithEvents BTN_RenameGroup As System.Windows.Forms.Button
     Public WithEvents BTN_MoveSelected As System.Windows.Forms.Button
@@ -48,10 +48,10 @@ Partial Class SizingCostAssignmentsUC
     Friend WithEvents ToolTip1 As ToolTip
     Friend WithEvents Panel3 As Panel
     Friend WithEvents Panel4 As Panel
-    Friend WithEvents FRM_ButtonHolder As RENVEVIAPanel
+    Friend WithEvents FRM_ButtonHolder As AFTPanel
     Private WithEvents BTN_NoInclude As Button
     Private WithEvents BTN_AlwaysInclude As Button
     Private WithEvents BTN_IncludeNoSize As Button
     Private WithEvents BTN_SizeChanges As Button
-    Private WithEvents FRM_MoveButtonHolder As RENVEVIAPanel
+    Private WithEvents FRM_MoveButtonHolder As AFTPanel
 End Class

@@ -221,13 +221,13 @@ again:  With nf
 
             If ReturnCode = 1 Then
                 Cursor.Current = Cursors.Default
-                MsgBox("That group name already exists. Please enter a new name.", MsgBoxStyle.Exclamation, RENVEVIAAppName)
+                MsgBox("That group name already exists. Please enter a new name.", MsgBoxStyle.Exclamation, AFTAppName)
                 ' A return of 1 means the name is taken. The dialog reopens with the old name
                 ' preselected until the user enters a free name or cancels.
                 GoTo again
             ElseIf ReturnCode > 1 Then
                 Cursor.Current = Cursors.Default
-                MsgBox("Error renaming group.", MsgBoxStyle.Exclamation, RENVEVIAAppName)
+                MsgBox("Error renaming group.", MsgBoxStyle.Exclamation, AFTAppName)
                 Exit Sub
             Else
                 'Group name was successful

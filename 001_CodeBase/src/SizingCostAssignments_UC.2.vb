@@ -82,7 +82,7 @@ Partial Class SizingCostAssignments_UC
                     ' group span sorts by all groups including Not in Group, the Not in Group
                     ' column below row 0 sorts by that column, row 1 over group columns sorts all
                     ' groups without Not in Group, and row 2 sorts by the one group clicked.
-                    If GetNumCommonSizeGroups(Group_Cls.grouptypeEnum.grouptypeCommonSize) > 0 Then
+                    If GetNumCommonSizeGroups(CGroup.grouptypeEnum.grouptypeCommonSize) > 0 Then
                         If MouseCol = 0 Then
                             sortType = sortTypeEnum.sortTypeNumber
                             SortColumn = -1
@@ -357,7 +357,7 @@ Partial Class SizingCostAssignments_UC
             Select Case ActiveSizeCostObjType
                 Case sizecostTypeEnum.sizecostPipes
                     Dim col, NumGroups, GroupIndex As Integer
-                    NumGroups = GetNumCommonSizeGroups(Group_Cls.grouptypeEnum.grouptypeCommonSize)
+                    NumGroups = GetNumCommonSizeGroups(CGroup.grouptypeEnum.grouptypeCommonSize)
 
                     If GroupName = "Not in Group" Then
                         Return -1
@@ -391,7 +391,7 @@ Partial Class SizingCostAssignments_UC
             Exit Sub
         End If
 
-        GroupMgrForm.SetUpGroupManagerForm(True, Group_Cls.grouptypeEnum.grouptypeCommonSize)
+        GroupMgrForm.SetUpGroupManagerForm(True, CGroup.grouptypeEnum.grouptypeCommonSize)
 
         If GroupMgrForm.DialogResult = Windows.Forms.DialogResult.OK Then
             ' Only on OK are links reset and the grid rebuilt, so the new group column appears.
@@ -502,7 +502,7 @@ Partial Class SizingCostAssignments_UC
         ' groups exist and the pointer is on a named group column; the Not in Group column never
         ' shows it.
         If ActiveSizeCostObjType = sizecostTypeEnum.sizecostPipes Then
-            If GetNumCommonSizeGroups(Group_Cls.grouptypeEnum.grouptypeCommonSize) > 0 Then
+            If GetNumCommonSizeGroups(CGroup.grouptypeEnum.grouptypeCommonSize) > 0 Then
                 If GetGridRadioButtonState(GRD_SizeCostAssignments, e.Row, grdcolDontSizeIncCost) = CellCheckedSettings.flexChecked _
                         Or GetGridRadioButtonState(GRD_SizeCostAssignments, e.Row, grdcolDontSizeNoCost) = CellCheckedSettings.flexChecked Then
                     If e.Col >= grdcolStartGroupNames Then
@@ -578,7 +578,7 @@ Partial Class SizingCostAssignments_UC
 
     Private Sub SetupEditGroupingMenus(ByVal CSGRow As Boolean)
 
-        Dim NumGroups As Integer = GetNumCommonSizeGroups(Group_Cls.grouptypeEnum.grouptypeCommonSize)
+        Dim NumGroups As Integer = GetNumCommonSizeGroups(CGroup.grouptypeEnum.grouptypeCommonSize)
         Dim selectedGroupName As String
 
         ' Swallows the next left grid click; see the check at the top of the Click handler.
@@ -687,14 +687,14 @@ Partial Class SizingCostAssignments_UC
     Private Sub UpdateGroupDropDownLists(ByVal CSGRow As Boolean)
 
         Dim group As Integer
-        Dim groupEnum As Group_Cls.grouptypeEnum
+        Dim groupEnum As CGroup.grouptypeEnum
 
         Select Case ActiveSizeCostObjType
 
             Case sizecostTypeEnum.sizecostPipes
-                groupEnum = Group_Cls.grouptypeEnum.grouptypeCommonSize
+                groupEnum = CGroup.grouptypeEnum.grouptypeCommonSize
             Case sizecostTypeEnum.sizecostPumps
-                groupEnum = Group_Cls.grouptypeEnum.grouptypeMaxCostPumpMaterial
+                groupEnum = CGroup.grouptypeEnum.grouptypeMaxCostPumpMaterial
 
         End Select
 

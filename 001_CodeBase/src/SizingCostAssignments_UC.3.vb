@@ -14,15 +14,15 @@ Partial Friend Class SizingCostAssignments_UC
     '------------------------------------------------------------------------------------------------
     Private Sub UpdateGroupNameMenuList()
         Dim i As Integer
-        Dim GroupType As Group_Cls.grouptypeEnum
+        Dim GroupType As CGroup.grouptypeEnum
 
         Select Case ActiveSizeCostObjType
             Case sizecostTypeEnum.sizecostPipes
-                GroupType = Group_Cls.grouptypeEnum.grouptypeCommonSize
+                GroupType = CGroup.grouptypeEnum.grouptypeCommonSize
             Case sizecostTypeEnum.sizecostPumps
-                GroupType = Group_Cls.grouptypeEnum.grouptypeMaxCostPumpMaterial
+                GroupType = CGroup.grouptypeEnum.grouptypeMaxCostPumpMaterial
             Case sizecostTypeEnum.sizecostCVs
-                GroupType = Group_Cls.grouptypeEnum.grouptypeMaxCostCVMaterial
+                GroupType = CGroup.grouptypeEnum.grouptypeMaxCostCVMaterial
         End Select
 
         With mGroupNameList
@@ -96,7 +96,7 @@ Partial Friend Class SizingCostAssignments_UC
     'Adds a new group to the project
     '-------------------------------------------------------------------
     Private Function AddNewGroup(ByRef LocalActiveSizeCostObjType As sizecostTypeEnum) As Boolean
-        Dim GroupType As Group_Cls.grouptypeEnum
+        Dim GroupType As CGroup.grouptypeEnum
         Dim NewGroupName As String
         Dim AddResult As Boolean
 
@@ -112,15 +112,15 @@ Partial Friend Class SizingCostAssignments_UC
             With TextboxForm
                 Select LocalActiveSizeCostObjType
                     Case sizecostTypeEnum.sizecostPipes
-                        GroupType = Group_Cls.grouptypeEnum.grouptypeCommonSize
+                        GroupType = CGroup.grouptypeEnum.grouptypeCommonSize
                         .Text = "New Common Size Group"
                         .LBL_Header.Text = "New Common Size Group Name"
                     Case sizecostTypeEnum.sizecostPumps
-                        GroupType = Group_Cls.grouptypeEnum.grouptypeMaxCostPumpMaterial
+                        GroupType = CGroup.grouptypeEnum.grouptypeMaxCostPumpMaterial
                         .Text = "New Pump Maximum Cost Group"
                         .LBL_Header.Text = "New Maximum Cost Group Name"
                     Case sizecostTypeEnum.sizecostCVs
-                        GroupType = Group_Cls.grouptypeEnum.grouptypeMaxCostCVMaterial
+                        GroupType = CGroup.grouptypeEnum.grouptypeMaxCostCVMaterial
                         .Text = "New Control Valve Maximum Cost Group"
                         .LBL_Header.Text = "New Maximum Cost Group Name"
                 End Select
@@ -167,19 +167,19 @@ Partial Friend Class SizingCostAssignments_UC
 
             Select LocalActiveSizeCostObjType
                 Case sizecostTypeEnum.sizecostPumps
-                    GroupType = Group_Cls.grouptypeEnum.grouptypeMaxCostPumpInstall
+                    GroupType = CGroup.grouptypeEnum.grouptypeMaxCostPumpInstall
                     AddResult = WkspGroups.AddGroup(NewGroupName, GroupType, True)
                     ScenarioMgr.ActiveScenario.CreateNewGroupStartAtThisSceanrio(WkspGroups.Item(WkspGroups.NumGroups).BuildData, NewGroupName, GroupType, True)
 
-                    GroupType = Group_Cls.grouptypeEnum.grouptypeMaxCostPumpMaint
+                    GroupType = CGroup.grouptypeEnum.grouptypeMaxCostPumpMaint
                     AddResult = WkspGroups.AddGroup(NewGroupName, GroupType, True)
                     ScenarioMgr.ActiveScenario.CreateNewGroupStartAtThisSceanrio(WkspGroups.Item(WkspGroups.NumGroups).BuildData, NewGroupName, GroupType, True)
                 Case sizecostTypeEnum.sizecostCVs
-                    GroupType = Group_Cls.grouptypeEnum.grouptypeMaxCostCVInstall
+                    GroupType = CGroup.grouptypeEnum.grouptypeMaxCostCVInstall
                     AddResult = WkspGroups.AddGroup(NewGroupName, GroupType, True)
                     ScenarioMgr.ActiveScenario.CreateNewGroupStartAtThisSceanrio(WkspGroups.Item(WkspGroups.NumGroups).BuildData, NewGroupName, GroupType, True)
 
-                    GroupType = Group_Cls.grouptypeEnum.grouptypeMaxCostCVMaint
+                    GroupType = CGroup.grouptypeEnum.grouptypeMaxCostCVMaint
                     AddResult = WkspGroups.AddGroup(NewGroupName, GroupType, True)
                     ScenarioMgr.ActiveScenario.CreateNewGroupStartAtThisSceanrio(WkspGroups.Item(WkspGroups.NumGroups).BuildData, NewGroupName, GroupType, True)
             End Select
@@ -224,20 +224,20 @@ Partial Friend Class SizingCostAssignments_UC
         Dim NewGroupName As String
         Dim i As Integer
         Dim RetVal As Integer
-        Dim GroupType As Group_Cls.grouptypeEnum
+        Dim GroupType As CGroup.grouptypeEnum
         Dim NumComSizeGroups As Integer
         Dim TextboxForm As New General_Textbox_Form
 
         Select Case ActiveSizeCostObjType
             Case sizecostTypeEnum.sizecostPipes
-                GroupType = Group_Cls.grouptypeEnum.grouptypeCommonSize
+                GroupType = CGroup.grouptypeEnum.grouptypeCommonSize
                 ' The group count is only needed for pipes, because only the pipe branch below
                 ' scans a fixed block of group columns.
-                NumComSizeGroups = GetNumCommonSizeGroups(Group_Cls.grouptypeEnum.grouptypeCommonSize)
+                NumComSizeGroups = GetNumCommonSizeGroups(CGroup.grouptypeEnum.grouptypeCommonSize)
             Case sizecostTypeEnum.sizecostPumps
-                GroupType = Group_Cls.grouptypeEnum.grouptypeMaxCostPumpMaterial
+                GroupType = CGroup.grouptypeEnum.grouptypeMaxCostPumpMaterial
             Case sizecostTypeEnum.sizecostCVs
-                GroupType = Group_Cls.grouptypeEnum.grouptypeMaxCostCVMaterial
+                GroupType = CGroup.grouptypeEnum.grouptypeMaxCostCVMaterial
         End Select
 
         Do
@@ -317,11 +317,11 @@ Partial Friend Class SizingCostAssignments_UC
         ' renamed to match after the grid headers are updated.
         Select Case ActiveSizeCostObjType
             Case sizecostTypeEnum.sizecostPumps
-                RetVal = WkspGroups.RenameGroup(OldName, NewGroupName, Group_Cls.grouptypeEnum.grouptypeMaxCostPumpInstall)
-                RetVal = WkspGroups.RenameGroup(OldName, NewGroupName, Group_Cls.grouptypeEnum.grouptypeMaxCostPumpMaint)
+                RetVal = WkspGroups.RenameGroup(OldName, NewGroupName, CGroup.grouptypeEnum.grouptypeMaxCostPumpInstall)
+                RetVal = WkspGroups.RenameGroup(OldName, NewGroupName, CGroup.grouptypeEnum.grouptypeMaxCostPumpMaint)
             Case sizecostTypeEnum.sizecostCVs
-                RetVal = WkspGroups.RenameGroup(OldName, NewGroupName, Group_Cls.grouptypeEnum.grouptypeMaxCostCVInstall)
-                RetVal = WkspGroups.RenameGroup(OldName, NewGroupName, Group_Cls.grouptypeEnum.grouptypeMaxCostCVMaint)
+                RetVal = WkspGroups.RenameGroup(OldName, NewGroupName, CGroup.grouptypeEnum.grouptypeMaxCostCVInstall)
+                RetVal = WkspGroups.RenameGroup(OldName, NewGroupName, CGroup.grouptypeEnum.grouptypeMaxCostCVMaint)
         End Select
         ' Called after the header text changes so the sort icon matches the new header.
         PlaceSortIcon(True)
@@ -359,7 +359,7 @@ Partial Friend Class SizingCostAssignments_UC
         With GRD_SizeCostAssignments
             Select Case ActiveSizeCostObjType
                 Case sizecostTypeEnum.sizecostPipes
-                    NumComSizeGroups = GetNumCommonSizeGroups(Group_Cls.grouptypeEnum.grouptypeCommonSize)
+                    NumComSizeGroups = GetNumCommonSizeGroups(CGroup.grouptypeEnum.grouptypeCommonSize)
                     'find currently selected CSG
                     NewSelectedCSG = -1
                     For i = grdcolStartGroupNames To grdcolStartGroupNames + NumComSizeGroups - 1
@@ -386,20 +386,20 @@ Partial Friend Class SizingCostAssignments_UC
                     ShowRowCostImages(sizecostTypeEnum.sizecostPipes, ObjectIndex, SelRow)
                     ' An undo entry is added only when the value actually changes. The value
                     ' checked before the click is passed first and the target second.
-                    If PutOnUndoStack = True And ObjCSG <> NewSelectedCSG Then UndoRedoManager.AddAction_CSGMCGSetting(sizecostTypeEnum.sizecostPipes, PipeObj(ObjectIndex).Number, Group_Cls.grouptypeEnum.grouptypeGeneral, NewSelectedCSG, ObjCSG, UndoRedoMgr.ActionSetTypeEnum.actionSetCSGSetting)
+                    If PutOnUndoStack = True And ObjCSG <> NewSelectedCSG Then UndoRedoManager.AddAction_CSGMCGSetting(sizecostTypeEnum.sizecostPipes, PipeObj(ObjectIndex).Number, CGroup.grouptypeEnum.grouptypeGeneral, NewSelectedCSG, ObjCSG, UndoRedoMgr.ActionSetTypeEnum.actionSetCSGSetting)
 
             Case sizecostTypeEnum.sizecostPumps, sizecostTypeEnum.sizecostCVs
                 Dim NumComSizeMat As Integer
                 Dim NumComSizeInst As Integer
                 Dim NumComSizeMaint As Integer
                 If ActiveSizeCostObjType = sizecostTypeEnum.sizecostPumps Then
-                    NumComSizeMat = GetNumCommonSizeGroups(Group_Cls.grouptypeEnum.grouptypeMaxCostPumpMaterial)
-                    NumComSizeInst = GetNumCommonSizeGroups(Group_Cls.grouptypeEnum.grouptypeMaxCostPumpInstall)
-                    NumComSizeMaint = GetNumCommonSizeGroups(Group_Cls.grouptypeEnum.grouptypeMaxCostPumpMaint)
+                    NumComSizeMat = GetNumCommonSizeGroups(CGroup.grouptypeEnum.grouptypeMaxCostPumpMaterial)
+                    NumComSizeInst = GetNumCommonSizeGroups(CGroup.grouptypeEnum.grouptypeMaxCostPumpInstall)
+                    NumComSizeMaint = GetNumCommonSizeGroups(CGroup.grouptypeEnum.grouptypeMaxCostPumpMaint)
                 ElseIf ActiveSizeCostObjType = sizecostTypeEnum.sizecostCVs Then
-                    NumComSizeMat = GetNumCommonSizeGroups(Group_Cls.grouptypeEnum.grouptypeMaxCostCVMaterial)
-                    NumComSizeInst = GetNumCommonSizeGroups(Group_Cls.grouptypeEnum.grouptypeMaxCostCVInstall)
-                    NumComSizeMaint = GetNumCommonSizeGroups(Group_Cls.grouptypeEnum.grouptypeMaxCostCVMaint)
+                    NumComSizeMat = GetNumCommonSizeGroups(CGroup.grouptypeEnum.grouptypeMaxCostCVMaterial)
+                    NumComSizeInst = GetNumCommonSizeGroups(CGroup.grouptypeEnum.grouptypeMaxCostCVInstall)
+                    NumComSizeMaint = GetNumCommonSizeGroups(CGroup.grouptypeEnum.grouptypeMaxCostCVMaint)
                 End If
 
                 ' The range is inclusive, so it covers NumComSizeMat + 1 columns, and the first
@@ -422,12 +422,12 @@ Partial Friend Class SizingCostAssignments_UC
                         'else revert back to old
                         ObjCSG = -1
                     End If
-                    SetMCGOnSingleJunction(ObjectIndex, NewSelectedMaterialMCG, ObjCSG, If(ActiveSizeCostObjType = sizecostTypeEnum.sizecostPumps, Group_Cls.grouptypeEnum.grouptypeMaxCostPumpMaterial, Group_Cls.grouptypeEnum.grouptypeMaxCostCVMaterial), optobjCostTypeEnum.optobjCostTypeMaterial, False, PutOnUndoStack)
+                    SetMCGOnSingleJunction(ObjectIndex, NewSelectedMaterialMCG, ObjCSG, If(ActiveSizeCostObjType = sizecostTypeEnum.sizecostPumps, CGroup.grouptypeEnum.grouptypeMaxCostPumpMaterial, CGroup.grouptypeEnum.grouptypeMaxCostCVMaterial), optobjCostTypeEnum.optobjCostTypeMaterial, False, PutOnUndoStack)
                     If PutOnUndoStack = True And ObjCSG <> NewSelectedMaterialMCG Then
                         If ActiveSizeCostObjType = sizecostTypeEnum.sizecostPumps Then
-                            UndoRedoManager.AddAction_CSGMCGSetting(ActiveSizeCostObjType, JctObj(ObjectIndex).Number, Group_Cls.grouptypeEnum.grouptypeMaxCostPumpMaterial, NewSelectedMaterialMCG, ObjCSG, UndoRedoMgr.ActionSetTypeEnum.actionSetCSGSetting)
+                            UndoRedoManager.AddAction_CSGMCGSetting(ActiveSizeCostObjType, JctObj(ObjectIndex).Number, CGroup.grouptypeEnum.grouptypeMaxCostPumpMaterial, NewSelectedMaterialMCG, ObjCSG, UndoRedoMgr.ActionSetTypeEnum.actionSetCSGSetting)
                         Else
-                            UndoRedoManager.AddAction_CSGMCGSetting(ActiveSizeCostObjType, JctObj(ObjectIndex).Number, Group_Cls.grouptypeEnum.grouptypeMaxCostCVMaterial, NewSelectedMaterialMCG, ObjCSG, UndoRedoMgr.ActionSetTypeEnum.actionSetCSGSetting)
+                            UndoRedoManager.AddAction_CSGMCGSetting(ActiveSizeCostObjType, JctObj(ObjectIndex).Number, CGroup.grouptypeEnum.grouptypeMaxCostCVMaterial, NewSelectedMaterialMCG, ObjCSG, UndoRedoMgr.ActionSetTypeEnum.actionSetCSGSetting)
                         End If
                     End If
                 End If
@@ -453,12 +453,12 @@ Partial Friend Class SizingCostAssignments_UC
                         ObjCSG = -1
                     End If
 
-                    SetMCGOnSingleJunction(ObjectIndex, NewSelectedInstallationMCG, ObjCSG, If(ActiveSizeCostObjType = sizecostTypeEnum.sizecostPumps, Group_Cls.grouptypeEnum.grouptypeMaxCostPumpInstall, Group_Cls.grouptypeEnum.grouptypeMaxCostCVInstall), optobjCostTypeEnum.optobjCostTypeInstallation, False, PutOnUndoStack)
+                    SetMCGOnSingleJunction(ObjectIndex, NewSelectedInstallationMCG, ObjCSG, If(ActiveSizeCostObjType = sizecostTypeEnum.sizecostPumps, CGroup.grouptypeEnum.grouptypeMaxCostPumpInstall, CGroup.grouptypeEnum.grouptypeMaxCostCVInstall), optobjCostTypeEnum.optobjCostTypeInstallation, False, PutOnUndoStack)
                     If PutOnUndoStack = True And ObjCSG <> NewSelectedInstallationMCG Then
                         If ActiveSizeCostObjType = sizecostTypeEnum.sizecostPumps Then
-                            UndoRedoManager.AddAction_CSGMCGSetting(ActiveSizeCostObjType, JctObj(ObjectIndex).Number, Group_Cls.grouptypeEnum.grouptypeMaxCostPumpInstall, NewSelectedInstallationMCG, ObjCSG, UndoRedoMgr.ActionSetTypeEnum.actionSetCSGSetting)
+                            UndoRedoManager.AddAction_CSGMCGSetting(ActiveSizeCostObjType, JctObj(ObjectIndex).Number, CGroup.grouptypeEnum.grouptypeMaxCostPumpInstall, NewSelectedInstallationMCG, ObjCSG, UndoRedoMgr.ActionSetTypeEnum.actionSetCSGSetting)
                         Else
-                            UndoRedoManager.AddAction_CSGMCGSetting(ActiveSizeCostObjType, JctObj(ObjectIndex).Number, Group_Cls.grouptypeEnum.grouptypeMaxCostCVInstall, NewSelectedInstallationMCG, ObjCSG, UndoRedoMgr.ActionSetTypeEnum.actionSetCSGSetting)
+                            UndoRedoManager.AddAction_CSGMCGSetting(ActiveSizeCostObjType, JctObj(ObjectIndex).Number, CGroup.grouptypeEnum.grouptypeMaxCostCVInstall, NewSelectedInstallationMCG, ObjCSG, UndoRedoMgr.ActionSetTypeEnum.actionSetCSGSetting)
                         End If
                     End If
                 End If
@@ -482,12 +482,12 @@ Partial Friend Class SizingCostAssignments_UC
                         'else revert back to old
                         ObjCSG = -1
                     End If
-                    SetMCGOnSingleJunction(ObjectIndex, NewSelectedMaintenanceMCG, ObjCSG, If(ActiveSizeCostObjType = sizecostTypeEnum.sizecostPumps, Group_Cls.grouptypeEnum.grouptypeMaxCostPumpMaint, Group_Cls.grouptypeEnum.grouptypeMaxCostCVMaint), optobjCostTypeEnum.optobjCostTypeMaintenance, False, PutOnUndoStack)
+                    SetMCGOnSingleJunction(ObjectIndex, NewSelectedMaintenanceMCG, ObjCSG, If(ActiveSizeCostObjType = sizecostTypeEnum.sizecostPumps, CGroup.grouptypeEnum.grouptypeMaxCostPumpMaint, CGroup.grouptypeEnum.grouptypeMaxCostCVMaint), optobjCostTypeEnum.optobjCostTypeMaintenance, False, PutOnUndoStack)
                     If PutOnUndoStack = True And ObjCSG <> NewSelectedMaintenanceMCG Then
                         If ActiveSizeCostObjType = sizecostTypeEnum.sizecostPumps Then
-                            UndoRedoManager.AddAction_CSGMCGSetting(ActiveSizeCostObjType, JctObj(ObjectIndex).Number, Group_Cls.grouptypeEnum.grouptypeMaxCostPumpMaint, NewSelectedMaintenanceMCG, ObjCSG, UndoRedoMgr.ActionSetTypeEnum.actionSetCSGSetting)
+                            UndoRedoManager.AddAction_CSGMCGSetting(ActiveSizeCostObjType, JctObj(ObjectIndex).Number, CGroup.grouptypeEnum.grouptypeMaxCostPumpMaint, NewSelectedMaintenanceMCG, ObjCSG, UndoRedoMgr.ActionSetTypeEnum.actionSetCSGSetting)
                         Else
-                            UndoRedoManager.AddAction_CSGMCGSetting(ActiveSizeCostObjType, JctObj(ObjectIndex).Number, Group_Cls.grouptypeEnum.grouptypeMaxCostCVMaint, NewSelectedMaintenanceMCG, ObjCSG, UndoRedoMgr.ActionSetTypeEnum.actionSetCSGSetting)
+                            UndoRedoManager.AddAction_CSGMCGSetting(ActiveSizeCostObjType, JctObj(ObjectIndex).Number, CGroup.grouptypeEnum.grouptypeMaxCostCVMaint, NewSelectedMaintenanceMCG, ObjCSG, UndoRedoMgr.ActionSetTypeEnum.actionSetCSGSetting)
                         End If
                     End If
 

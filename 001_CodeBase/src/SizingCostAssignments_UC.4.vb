@@ -29,7 +29,7 @@ Partial Class SizingCostAssignments_UC
 
         Select Case ActiveSizeCostObjType
             Case sizecostTypeEnum.sizecostPipes
-                NumberOfSizeGroups = GetNumCommonSizeGroups(Group_Cls.grouptypeEnum.grouptypeCommonSize)
+                NumberOfSizeGroups = GetNumCommonSizeGroups(CGroup.grouptypeEnum.grouptypeCommonSize)
                 If GroupName = "Delete All" Then
                     ' Button2 makes No the default, so pressing Enter does not delete.
                     MsgBoxAns = ShowMessage("Are you sure you want to delete all common size groups?",
@@ -70,11 +70,11 @@ Partial Class SizingCostAssignments_UC
                         ' ColElementID is reused here as a 1-based counter into groupNames.
                         For ColElementID = 1 To NumberOfSizeGroups
                             'delete the size groupname
-                            ComponentData.WkspGroups.DeleteGroup(groupNames(ColElementID), Group_Cls.grouptypeEnum.grouptypeCommonSize)
+                            ComponentData.WkspGroups.DeleteGroup(groupNames(ColElementID), CGroup.grouptypeEnum.grouptypeCommonSize)
                             ' Both the workspace group list and the active scenario (from this
                             ' scenario onward) must drop the name, or the scenario keeps a
                             ' reference to a deleted group.
-                            ComponentData.ScenarioMgr.ActiveScenario.DeleteGroupStartAtThisSceanrio(groupNames(ColElementID), Group_Cls.grouptypeEnum.grouptypeCommonSize, True, True)
+                            ComponentData.ScenarioMgr.ActiveScenario.DeleteGroupStartAtThisSceanrio(groupNames(ColElementID), CGroup.grouptypeEnum.grouptypeCommonSize, True, True)
                         Next ColElementID
 
                     End With
@@ -125,8 +125,8 @@ Partial Class SizingCostAssignments_UC
                         ResetLinksFromCustomSizeGroups(False, -1, -1, -1, False) 'deletes pipes from groups that are no longer assigned to any groups
 
                         'delete the groupname from the list: 
-                        ComponentData.WkspGroups.DeleteGroup(GroupName, Group_Cls.grouptypeEnum.grouptypeCommonSize)
-                        ComponentData.ScenarioMgr.ActiveScenario.DeleteGroupStartAtThisSceanrio(GroupName, Group_Cls.grouptypeEnum.grouptypeCommonSize, True, True)
+                        ComponentData.WkspGroups.DeleteGroup(GroupName, CGroup.grouptypeEnum.grouptypeCommonSize)
+                        ComponentData.ScenarioMgr.ActiveScenario.DeleteGroupStartAtThisSceanrio(GroupName, CGroup.grouptypeEnum.grouptypeCommonSize, True, True)
 
                         'if deleting the sorted group - reset column
                         If sortType = sortTypeEnum.sortTypeSingleGroup Then
@@ -147,9 +147,9 @@ Partial Class SizingCostAssignments_UC
             ' group types.
             Case sizecostTypeEnum.sizecostPumps, sizecostTypeEnum.sizecostCVs
                 If ActiveSizeCostObjType = sizecostTypeEnum.sizecostPumps Then
-                    NumberOfCostGroups = GetNumCommonSizeGroups(Group_Cls.grouptypeEnum.grouptypeMaxCostPumpMaterial)
+                    NumberOfCostGroups = GetNumCommonSizeGroups(CGroup.grouptypeEnum.grouptypeMaxCostPumpMaterial)
                 Else
-                    NumberOfCostGroups = GetNumCommonSizeGroups(Group_Cls.grouptypeEnum.grouptypeMaxCostCVMaterial)
+                    NumberOfCostGroups = GetNumCommonSizeGroups(CGroup.grouptypeEnum.grouptypeMaxCostCVMaterial)
                 End If
                 If GroupName = "Delete All" Then
                     'just get rid of what's in the pipes/groups
@@ -182,19 +182,19 @@ Partial Class SizingCostAssignments_UC
                         For ColElementID = 1 To NumberOfCostGroups
                             Select Case ActiveSizeCostObjType
                                 Case sizecostTypeEnum.sizecostPumps
-                                    ComponentData.WkspGroups.DeleteGroup(localGroupNames(ColElementID), Group_Cls.grouptypeEnum.grouptypeMaxCostPumpMaterial)
-                                    ComponentData.WkspGroups.DeleteGroup(localGroupNames(ColElementID), Group_Cls.grouptypeEnum.grouptypeMaxCostPumpInstall)
-                                    ComponentData.WkspGroups.DeleteGroup(localGroupNames(ColElementID), Group_Cls.grouptypeEnum.grouptypeMaxCostPumpMaint)
-                                    ComponentData.ScenarioMgr.ActiveScenario.DeleteGroupStartAtThisSceanrio(localGroupNames(ColElementID), Group_Cls.grouptypeEnum.grouptypeMaxCostPumpMaterial, True, True)
-                                    ComponentData.ScenarioMgr.ActiveScenario.DeleteGroupStartAtThisSceanrio(localGroupNames(ColElementID), Group_Cls.grouptypeEnum.grouptypeMaxCostPumpInstall, True, True)
-                                    ComponentData.ScenarioMgr.ActiveScenario.DeleteGroupStartAtThisSceanrio(localGroupNames(ColElementID), Group_Cls.grouptypeEnum.grouptypeMaxCostPumpMaint, True, True)
+                                    ComponentData.WkspGroups.DeleteGroup(localGroupNames(ColElementID), CGroup.grouptypeEnum.grouptypeMaxCostPumpMaterial)
+                                    ComponentData.WkspGroups.DeleteGroup(localGroupNames(ColElementID), CGroup.grouptypeEnum.grouptypeMaxCostPumpInstall)
+                                    ComponentData.WkspGroups.DeleteGroup(localGroupNames(ColElementID), CGroup.grouptypeEnum.grouptypeMaxCostPumpMaint)
+                                    ComponentData.ScenarioMgr.ActiveScenario.DeleteGroupStartAtThisSceanrio(localGroupNames(ColElementID), CGroup.grouptypeEnum.grouptypeMaxCostPumpMaterial, True, True)
+                                    ComponentData.ScenarioMgr.ActiveScenario.DeleteGroupStartAtThisSceanrio(localGroupNames(ColElementID), CGroup.grouptypeEnum.grouptypeMaxCostPumpInstall, True, True)
+                                    ComponentData.ScenarioMgr.ActiveScenario.DeleteGroupStartAtThisSceanrio(localGroupNames(ColElementID), CGroup.grouptypeEnum.grouptypeMaxCostPumpMaint, True, True)
                                 Case sizecostTypeEnum.sizecostCVs
-                                    ComponentData.WkspGroups.DeleteGroup(localGroupNames(ColElementID), Group_Cls.grouptypeEnum.grouptypeMaxCostCVMaterial)
-                                    ComponentData.WkspGroups.DeleteGroup(localGroupNames(ColElementID), Group_Cls.grouptypeEnum.grouptypeMaxCostCVInstall)
-                                    ComponentData.WkspGroups.DeleteGroup(localGroupNames(ColElementID), Group_Cls.grouptypeEnum.grouptypeMaxCostCVMaint)
-                                    ComponentData.ScenarioMgr.ActiveScenario.DeleteGroupStartAtThisSceanrio(localGroupNames(ColElementID), Group_Cls.grouptypeEnum.grouptypeMaxCostCVMaterial, True, True)
-                                    ComponentData.ScenarioMgr.ActiveScenario.DeleteGroupStartAtThisSceanrio(localGroupNames(ColElementID), Group_Cls.grouptypeEnum.grouptypeMaxCostCVInstall, True, True)
-                                    ComponentData.ScenarioMgr.ActiveScenario.DeleteGroupStartAtThisSceanrio(localGroupNames(ColElementID), Group_Cls.grouptypeEnum.grouptypeMaxCostCVMaint, True, True)
+                                    ComponentData.WkspGroups.DeleteGroup(localGroupNames(ColElementID), CGroup.grouptypeEnum.grouptypeMaxCostCVMaterial)
+                                    ComponentData.WkspGroups.DeleteGroup(localGroupNames(ColElementID), CGroup.grouptypeEnum.grouptypeMaxCostCVInstall)
+                                    ComponentData.WkspGroups.DeleteGroup(localGroupNames(ColElementID), CGroup.grouptypeEnum.grouptypeMaxCostCVMaint)
+                                    ComponentData.ScenarioMgr.ActiveScenario.DeleteGroupStartAtThisSceanrio(localGroupNames(ColElementID), CGroup.grouptypeEnum.grouptypeMaxCostCVMaterial, True, True)
+                                    ComponentData.ScenarioMgr.ActiveScenario.DeleteGroupStartAtThisSceanrio(localGroupNames(ColElementID), CGroup.grouptypeEnum.grouptypeMaxCostCVInstall, True, True)
+                                    ComponentData.ScenarioMgr.ActiveScenario.DeleteGroupStartAtThisSceanrio(localGroupNames(ColElementID), CGroup.grouptypeEnum.grouptypeMaxCostCVMaint, True, True)
                             End Select
                         Next
 
@@ -268,19 +268,19 @@ Partial Class SizingCostAssignments_UC
                                 ' A max cost group exists as three group types (material,
                                 ' installation, maintenance) under one name, so all three are
                                 ' deleted from the workspace and from the active scenario onward.
-                                ComponentData.WkspGroups.DeleteGroup(GroupName, Group_Cls.grouptypeEnum.grouptypeMaxCostPumpMaterial)
-                                ComponentData.WkspGroups.DeleteGroup(GroupName, Group_Cls.grouptypeEnum.grouptypeMaxCostPumpInstall)
-                                ComponentData.WkspGroups.DeleteGroup(GroupName, Group_Cls.grouptypeEnum.grouptypeMaxCostPumpMaint)
-                                ComponentData.ScenarioMgr.ActiveScenario.DeleteGroupStartAtThisSceanrio(GroupName, Group_Cls.grouptypeEnum.grouptypeMaxCostPumpMaterial, True, True)
-                                ComponentData.ScenarioMgr.ActiveScenario.DeleteGroupStartAtThisSceanrio(GroupName, Group_Cls.grouptypeEnum.grouptypeMaxCostPumpInstall, True, True)
-                                ComponentData.ScenarioMgr.ActiveScenario.DeleteGroupStartAtThisSceanrio(GroupName, Group_Cls.grouptypeEnum.grouptypeMaxCostPumpMaint, True, True)
+                                ComponentData.WkspGroups.DeleteGroup(GroupName, CGroup.grouptypeEnum.grouptypeMaxCostPumpMaterial)
+                                ComponentData.WkspGroups.DeleteGroup(GroupName, CGroup.grouptypeEnum.grouptypeMaxCostPumpInstall)
+                                ComponentData.WkspGroups.DeleteGroup(GroupName, CGroup.grouptypeEnum.grouptypeMaxCostPumpMaint)
+                                ComponentData.ScenarioMgr.ActiveScenario.DeleteGroupStartAtThisSceanrio(GroupName, CGroup.grouptypeEnum.grouptypeMaxCostPumpMaterial, True, True)
+                                ComponentData.ScenarioMgr.ActiveScenario.DeleteGroupStartAtThisSceanrio(GroupName, CGroup.grouptypeEnum.grouptypeMaxCostPumpInstall, True, True)
+                                ComponentData.ScenarioMgr.ActiveScenario.DeleteGroupStartAtThisSceanrio(GroupName, CGroup.grouptypeEnum.grouptypeMaxCostPumpMaint, True, True)
                             Case sizecostTypeEnum.sizecostCVs
-                                ComponentData.WkspGroups.DeleteGroup(GroupName, Group_Cls.grouptypeEnum.grouptypeMaxCostCVMaterial)
-                                ComponentData.WkspGroups.DeleteGroup(GroupName, Group_Cls.grouptypeEnum.grouptypeMaxCostCVInstall)
-                                ComponentData.WkspGroups.DeleteGroup(GroupName, Group_Cls.grouptypeEnum.grouptypeMaxCostCVMaint)
-                                ComponentData.ScenarioMgr.ActiveScenario.DeleteGroupStartAtThisSceanrio(GroupName, Group_Cls.grouptypeEnum.grouptypeMaxCostCVMaterial, True, True)
-                                ComponentData.ScenarioMgr.ActiveScenario.DeleteGroupStartAtThisSceanrio(GroupName, Group_Cls.grouptypeEnum.grouptypeMaxCostCVInstall, True, True)
-                                ComponentData.ScenarioMgr.ActiveScenario.DeleteGroupStartAtThisSceanrio(GroupName, Group_Cls.grouptypeEnum.grouptypeMaxCostCVMaint, True, True)
+                                ComponentData.WkspGroups.DeleteGroup(GroupName, CGroup.grouptypeEnum.grouptypeMaxCostCVMaterial)
+                                ComponentData.WkspGroups.DeleteGroup(GroupName, CGroup.grouptypeEnum.grouptypeMaxCostCVInstall)
+                                ComponentData.WkspGroups.DeleteGroup(GroupName, CGroup.grouptypeEnum.grouptypeMaxCostCVMaint)
+                                ComponentData.ScenarioMgr.ActiveScenario.DeleteGroupStartAtThisSceanrio(GroupName, CGroup.grouptypeEnum.grouptypeMaxCostCVMaterial, True, True)
+                                ComponentData.ScenarioMgr.ActiveScenario.DeleteGroupStartAtThisSceanrio(GroupName, CGroup.grouptypeEnum.grouptypeMaxCostCVInstall, True, True)
+                                ComponentData.ScenarioMgr.ActiveScenario.DeleteGroupStartAtThisSceanrio(GroupName, CGroup.grouptypeEnum.grouptypeMaxCostCVMaint, True, True)
                         End Select
                     End With
                 End If

@@ -254,7 +254,7 @@ Partial Friend Class SizingCostAssignments_UC
         Dim NumCSGroups As Integer
 
         GetCurrentCSGIndexFromGrid = -1
-        NumCSGroups = GetNumCommonSizeGroups(Group_Cls.grouptypeEnum.grouptypeCommonSize)
+        NumCSGroups = GetNumCommonSizeGroups(CGroup.grouptypeEnum.grouptypeCommonSize)
         ' Group columns are contiguous from grdcolStartGroupNames, one for each common size group.
         ' The first set radio button wins.
         For CurCol = grdcolStartGroupNames To grdcolStartGroupNames + NumCSGroups - 1

@@ -44,7 +44,7 @@ Partial Friend Class SizingCostAssignments_UC
         Dim NumMaterialGroups As Integer
         Dim NumInstallationGroups As Integer
         Dim NumMaintenanceGroups As Integer
-        Dim GroupType As Group_Cls.grouptypeEnum
+        Dim GroupType As CGroup.grouptypeEnum
         Dim BSHDummy As C1.Win.C1FlexGrid.CellRange
         Dim sCostStr As String = GetSizingCostString(True)
 
@@ -53,15 +53,15 @@ Partial Friend Class SizingCostAssignments_UC
         ' Junctions fall to Case Else here and later get no group columns.
         Select Case ActiveSizeCostObjType
             Case sizecostTypeEnum.sizecostPipes
-                NumSizingGroups = GetNumCommonSizeGroups(Group_Cls.grouptypeEnum.grouptypeCommonSize)
+                NumSizingGroups = GetNumCommonSizeGroups(CGroup.grouptypeEnum.grouptypeCommonSize)
             Case sizecostTypeEnum.sizecostPumps
-                NumMaterialGroups = GetNumCommonSizeGroups(Group_Cls.grouptypeEnum.grouptypeMaxCostPumpMaterial)
-                NumInstallationGroups = GetNumCommonSizeGroups(Group_Cls.grouptypeEnum.grouptypeMaxCostPumpInstall)
-                NumMaintenanceGroups = GetNumCommonSizeGroups(Group_Cls.grouptypeEnum.grouptypeMaxCostPumpMaint)
+                NumMaterialGroups = GetNumCommonSizeGroups(CGroup.grouptypeEnum.grouptypeMaxCostPumpMaterial)
+                NumInstallationGroups = GetNumCommonSizeGroups(CGroup.grouptypeEnum.grouptypeMaxCostPumpInstall)
+                NumMaintenanceGroups = GetNumCommonSizeGroups(CGroup.grouptypeEnum.grouptypeMaxCostPumpMaint)
             Case sizecostTypeEnum.sizecostCVs
-                NumMaterialGroups = GetNumCommonSizeGroups(Group_Cls.grouptypeEnum.grouptypeMaxCostCVMaterial)
-                NumInstallationGroups = GetNumCommonSizeGroups(Group_Cls.grouptypeEnum.grouptypeMaxCostCVInstall)
-                NumMaintenanceGroups = GetNumCommonSizeGroups(Group_Cls.grouptypeEnum.grouptypeMaxCostCVMaint)
+                NumMaterialGroups = GetNumCommonSizeGroups(CGroup.grouptypeEnum.grouptypeMaxCostCVMaterial)
+                NumInstallationGroups = GetNumCommonSizeGroups(CGroup.grouptypeEnum.grouptypeMaxCostCVInstall)
+                NumMaintenanceGroups = GetNumCommonSizeGroups(CGroup.grouptypeEnum.grouptypeMaxCostCVMaint)
             Case Else
                 NumSizingGroups = 0
         End Select
@@ -161,7 +161,7 @@ Partial Friend Class SizingCostAssignments_UC
                         ' match the groups found here, or names fall outside the merged range.
                         Dim GrdColIndix As Integer = grdcolStartGroupNames - 1
                         For i As Integer = 1 To ComponentData.WkspGroups.NumGroups
-                            If ComponentData.WkspGroups(i).GroupType = Group_Cls.grouptypeEnum.grouptypeCommonSize Then
+                            If ComponentData.WkspGroups(i).GroupType = CGroup.grouptypeEnum.grouptypeCommonSize Then
                                 GrdColIndix += 1
                                 .MergeCol(GrdColIndix) = True
                                 ' A group column gets the spaces only when it is the sort column
@@ -195,9 +195,9 @@ Partial Friend Class SizingCostAssignments_UC
                         ' Only pumps and control valves reach this branch, so GroupType is always
                         ' set before the loop.
                         If ActiveSizeCostObjType = sizecostTypeEnum.sizecostPumps Then
-                            GroupType = Group_Cls.grouptypeEnum.grouptypeMaxCostPumpMaterial
+                            GroupType = CGroup.grouptypeEnum.grouptypeMaxCostPumpMaterial
                         ElseIf ActiveSizeCostObjType = sizecostTypeEnum.sizecostCVs Then
-                            GroupType = Group_Cls.grouptypeEnum.grouptypeMaxCostCVMaterial
+                            GroupType = CGroup.grouptypeEnum.grouptypeMaxCostCVMaterial
                         End If
                         For i As Integer = 1 To ComponentData.WkspGroups.NumGroups
                             If ComponentData.WkspGroups(i).GroupType = GroupType Then
@@ -218,9 +218,9 @@ Partial Friend Class SizingCostAssignments_UC
                     If NumInstallationGroups > 0 Then
                         Dim InstallationCol As Integer = grdcolInstallationStart
                         If ActiveSizeCostObjType = sizecostTypeEnum.sizecostPumps Then
-                            GroupType = Group_Cls.grouptypeEnum.grouptypeMaxCostPumpInstall
+                            GroupType = CGroup.grouptypeEnum.grouptypeMaxCostPumpInstall
                         ElseIf ActiveSizeCostObjType = sizecostTypeEnum.sizecostCVs Then
-                            GroupType = Group_Cls.grouptypeEnum.grouptypeMaxCostCVInstall
+                            GroupType = CGroup.grouptypeEnum.grouptypeMaxCostCVInstall
                         End If
                         For i As Integer = 1 To ComponentData.WkspGroups.NumGroups
                             If ComponentData.WkspGroups(i).GroupType = GroupType Then
@@ -245,9 +245,9 @@ Partial Friend Class SizingCostAssignments_UC
                         ' setting it once before the loop.
                         For i As Integer = 1 To ComponentData.WkspGroups.NumGroups
                             If ActiveSizeCostObjType = sizecostTypeEnum.sizecostPumps Then
-                                GroupType = Group_Cls.grouptypeEnum.grouptypeMaxCostPumpMaint
+                                GroupType = CGroup.grouptypeEnum.grouptypeMaxCostPumpMaint
                             ElseIf ActiveSizeCostObjType = sizecostTypeEnum.sizecostCVs Then
-                                GroupType = Group_Cls.grouptypeEnum.grouptypeMaxCostCVMaint
+                                GroupType = CGroup.grouptypeEnum.grouptypeMaxCostCVMaint
                             End If
                             If ComponentData.WkspGroups(i).GroupType = GroupType Then
                                 MaintCol += 1
@@ -313,7 +313,7 @@ Partial Friend Class SizingCostAssignments_UC
 
                     'list remaining common size groups
                     For i As Integer = SelectedGroupIndex + 1 To ComponentData.WkspGroups.NumGroups
-                        If ComponentData.WkspGroups(i).GroupType = Group_Cls.grouptypeEnum.grouptypeCommonSize Then
+                        If ComponentData.WkspGroups(i).GroupType = CGroup.grouptypeEnum.grouptypeCommonSize Then
                             For j As Integer = 1 To ComponentData.WkspGroups(i).NumPipes
                                 GroupPipeIndexList.Add(ComponentData.WkspGroups(i).PipeIndex(j))
                                 SortedList(ArrayIndex) = ComponentData.WkspGroups(i).PipeIndex(j)
@@ -323,7 +323,7 @@ Partial Friend Class SizingCostAssignments_UC
                     Next
                     'list remaining CSGs
                     For i As Integer = 1 To SelectedGroupIndex - 1
-                        If ComponentData.WkspGroups(i).GroupType = Group_Cls.grouptypeEnum.grouptypeCommonSize Then
+                        If ComponentData.WkspGroups(i).GroupType = CGroup.grouptypeEnum.grouptypeCommonSize Then
                             For j As Integer = 1 To ComponentData.WkspGroups(i).NumPipes
                                 GroupPipeIndexList.Add(ComponentData.WkspGroups(i).PipeIndex(j))
                                 SortedList(ArrayIndex) = ComponentData.WkspGroups(i).PipeIndex(j)
@@ -360,7 +360,7 @@ Partial Friend Class SizingCostAssignments_UC
                     FillPipeArray(ObjSelectEnum.ObjSelectAll, TmpSortedList, TempInt, True, -1)
                     'compute CSG pipes
                     For i As Integer = 1 To ComponentData.WkspGroups.NumGroups
-                        If ComponentData.WkspGroups(i).GroupType = Group_Cls.grouptypeEnum.grouptypeCommonSize Then
+                        If ComponentData.WkspGroups(i).GroupType = CGroup.grouptypeEnum.grouptypeCommonSize Then
                             For j As Integer = 1 To ComponentData.WkspGroups(i).NumPipes
                                 CSGPipeIndexList.Add(ComponentData.WkspGroups(i).PipeIndex(j))
                             Next
@@ -394,7 +394,7 @@ Partial Friend Class SizingCostAssignments_UC
                     Dim ArrayIndex As Integer = 1
                     FillPipeArray(ObjSelectEnum.ObjSelectAll, TmpSortedList, TempInt, True, -1)
                     For i As Integer = 1 To ComponentData.WkspGroups.NumGroups
-                        If ComponentData.WkspGroups(i).GroupType = Group_Cls.grouptypeEnum.grouptypeCommonSize Then
+                        If ComponentData.WkspGroups(i).GroupType = CGroup.grouptypeEnum.grouptypeCommonSize Then
                             For j As Integer = 1 To ComponentData.WkspGroups(i).NumPipes
                                 CSGPipeIndexList.Add(ComponentData.WkspGroups(i).PipeIndex(j))
                                 ' Group pipes are written straight into SortedList here, while
@@ -439,7 +439,7 @@ Partial Friend Class SizingCostAssignments_UC
                     FillPipeArray(ObjSelectEnum.ObjSelectAll, TmpSortedList, TempInt, True, -1)
                     'compute CSG pipes
                     For i As Integer = 1 To ComponentData.WkspGroups.NumGroups
-                        If ComponentData.WkspGroups(i).GroupType = Group_Cls.grouptypeEnum.grouptypeCommonSize Then
+                        If ComponentData.WkspGroups(i).GroupType = CGroup.grouptypeEnum.grouptypeCommonSize Then
                             For j As Integer = 1 To ComponentData.WkspGroups(i).NumPipes
                                 CSGPipeIndexList.Add(ComponentData.WkspGroups(i).PipeIndex(j))
                             Next
@@ -455,7 +455,7 @@ Partial Friend Class SizingCostAssignments_UC
 
                     Next
                     For i As Integer = 1 To ComponentData.WkspGroups.NumGroups
-                        If ComponentData.WkspGroups(i).GroupType = Group_Cls.grouptypeEnum.grouptypeCommonSize Then
+                        If ComponentData.WkspGroups(i).GroupType = CGroup.grouptypeEnum.grouptypeCommonSize Then
                             For j As Integer = 1 To ComponentData.WkspGroups(i).NumPipes
                                 SortedList(ArrayIndex) = ComponentData.WkspGroups(i).PipeIndex(j)
                                 ArrayIndex += 1

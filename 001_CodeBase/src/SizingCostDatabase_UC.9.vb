@@ -349,14 +349,14 @@ Partial Friend Class SizingCostDatabase_UC
                 End If
 
                 If Me.selectedTab = dbObjectTypeEnum.dbCVs Or Me.selectedTab = dbObjectTypeEnum.dbPumps Then
-                    Dim refJct As JunctionCommon = GlobalDeclarations.JctObj(nJcts(intRowIndex))
+                    Dim refJct As CJctCommon = GlobalDeclarations.JctObj(nJcts(intRowIndex))
                     refJct.ClearAllCostDBs(False)
                     For i As Integer = GetAssignGridObjectColFromGeneralCol(dbGRDAssignGeneralColEnum.colSelectedCDBs) + 1 To GetAssignGridObjectColFromGeneralCol(dbGRDAssignGeneralColEnum.colSelectedCDBs) + CostDBs.Count
                         If GRD_DBAssignments.GetCellCheck(row, i) = CheckEnum.Checked Then refJct.AddCostDB(CostDBs(i - GetAssignGridObjectColFromGeneralCol(dbGRDAssignGeneralColEnum.colSelectedCDBs) - 1), False)
                     Next
 
                     For Each index In dependentDesignCaseObjectIndices
-                        Dim ddcRefJct As JunctionCommon = GlobalDeclarations.JctObj(index)
+                        Dim ddcRefJct As CJctCommon = GlobalDeclarations.JctObj(index)
                         ddcRefJct.ClearAllCostDBs(False)
                         For i As Integer = GetAssignGridObjectColFromGeneralCol(dbGRDAssignGeneralColEnum.colSelectedCDBs) + 1 To GetAssignGridObjectColFromGeneralCol(dbGRDAssignGeneralColEnum.colSelectedCDBs) + CostDBs.Count
                             If GRD_DBAssignments.GetCellCheck(row, i) = CheckEnum.Checked Then ddcRefJct.AddCostDB(CostDBs(i - GetAssignGridObjectColFromGeneralCol(dbGRDAssignGeneralColEnum.colSelectedCDBs) - 1), False)
@@ -365,14 +365,14 @@ Partial Friend Class SizingCostDatabase_UC
                 End If
 
                 If Me.selectedTab = dbObjectTypeEnum.dbJcts Then
-                    Dim refJct As JunctionCommon = GlobalDeclarations.JctObj(Me.GRD_DBAssignments.RowData(row))
+                    Dim refJct As CJctCommon = GlobalDeclarations.JctObj(Me.GRD_DBAssignments.RowData(row))
                     refJct.ClearAllCostDBs(False)
                     For i As Integer = GetAssignGridObjectColFromGeneralCol(dbGRDAssignGeneralColEnum.colSelectedCDBs) + 1 To GetAssignGridObjectColFromGeneralCol(dbGRDAssignGeneralColEnum.colSelectedCDBs) + CostDBs.Count
                         If GRD_DBAssignments.GetCellCheck(row, i) = CheckEnum.Checked Then refJct.AddCostDB(GRD_DBAssignments.TextMatrix(1, i), False)
                     Next
 
                     For Each index In dependentDesignCaseObjectIndices
-                        Dim ddcRefJct As JunctionCommon = GlobalDeclarations.JctObj(index)
+                        Dim ddcRefJct As CJctCommon = GlobalDeclarations.JctObj(index)
                         ddcRefJct.ClearAllCostDBs(False)
                         For i As Integer = GetAssignGridObjectColFromGeneralCol(dbGRDAssignGeneralColEnum.colSelectedCDBs) + 1 To GetAssignGridObjectColFromGeneralCol(dbGRDAssignGeneralColEnum.colSelectedCDBs) + CostDBs.Count
                             If GRD_DBAssignments.GetCellCheck(row, i) = CheckEnum.Checked Then ddcRefJct.AddCostDB(GRD_DBAssignments.TextMatrix(1, i), False)
@@ -465,14 +465,14 @@ Partial Friend Class SizingCostDatabase_UC
             ' every energy column still checked is added back.
             Case dbChangeType.dbAssignEDBUncheckSingle
                 If Me.selectedTab = dbObjectTypeEnum.dbPumps Then
-                    Dim refJct As JunctionCommon = GlobalDeclarations.JctObj(nJcts(intRowIndex))
+                    Dim refJct As CJctCommon = GlobalDeclarations.JctObj(nJcts(intRowIndex))
                     refJct.ClearAllCostDBs(True)
                     For i As Integer = 3 + CostDBs.Count + 1 To 3 + CostDBs.Count + EnergyDBs.Count
                         If GRD_DBAssignments.GetCellCheck(row, i) = CheckEnum.Checked Then refJct.AddCostDB(GRD_DBAssignments.TextMatrix(1, i), True)
                     Next
 
                     For Each index In dependentDesignCaseObjectIndices
-                        Dim ddcRefJct As JunctionCommon = GlobalDeclarations.JctObj(index)
+                        Dim ddcRefJct As CJctCommon = GlobalDeclarations.JctObj(index)
                         ddcRefJct.ClearAllCostDBs(True)
                         For i As Integer = 3 + CostDBs.Count + 1 To 3 + CostDBs.Count + EnergyDBs.Count
                             If GRD_DBAssignments.GetCellCheck(row, i) = CheckEnum.Checked Then ddcRefJct.AddCostDB(GRD_DBAssignments.TextMatrix(1, i), True)

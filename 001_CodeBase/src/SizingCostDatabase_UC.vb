@@ -39,7 +39,7 @@ Partial Class SizingCostDatabase_UC
                         If WkspGroups.NumGroups > 0 Then
                             For i As Integer = 1 To WkspGroups.NumGroups
 
-                                If WkspGroups.Group(i).GroupType = Group_Cls.grouptypeEnum.grouptypeCommonSize Then
+                                If WkspGroups.Group(i).GroupType = CGroup.grouptypeEnum.grouptypeCommonSize Then
 
                                     .AddItem("")
                                     .InitCellDataStructForRow(.Rows - 1)

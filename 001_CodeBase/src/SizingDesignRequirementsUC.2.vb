@@ -228,7 +228,7 @@ Partial Public Class SizingDesignRequirementsUC
                 Msg = "The following error occurred while opening data file:" & vbNewLine & _
                       vbNewLine & Space(6) & CMDialogErrorCheck(Err.Number)
                 Beep()
-                MsgBox(Msg, vbExclamation, RenveviaAppName)
+                MsgBox(Msg, vbExclamation, AFTAppName)
                 Exit Sub
             End If
 
@@ -243,7 +243,7 @@ Partial Public Class SizingDesignRequirementsUC
             NEWFindHeading(FileNum, "[DESIGN REQUIREMENTS]", StartPos, False, False)
             If StartPos <> 0 Then
                 Beep()
-                MsgBox("This is not a valid Design Requirement file", vbExclamation, RenveviaAppName)
+                MsgBox("This is not a valid Design Requirement file", vbExclamation, AFTAppName)
                 NewFileClose(FileNum, Nothing, Nothing, Nothing, Nothing)
                 Exit Sub
             End If

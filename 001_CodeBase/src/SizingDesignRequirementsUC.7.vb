@@ -871,7 +871,7 @@ Partial Public Class SizingDesignRequirementsUC
                 ErrorMessageToUser &= " Please enter a new value."
                 ' After the message, the text is cleared and the edit is cancelled, so the user
                 ' stays in the cell with empty text.
-                MsgBox(ErrorMessageToUser, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+                MsgBox(ErrorMessageToUser, MsgBoxStyle.Exclamation, AFTAppName)
 
                 'clear the invalid data
                 .EditText = ""

@@ -34,7 +34,7 @@ Partial Class SizingDesignRequirementsUC
     Me.PNL_DefineDR = New RENVEVIA.RENVEVIAPanelXpand()
     Me.PNL_DRDefineControls = New System.Windows.Forms.Panel()
     Me.GRD_DesignRequirements = New RENVEVIA.RENVEVIAGrid()
-    Me.FRM_DefineDR_Buttons = New RENVEVIA.RENVEVIAPanel()
+    Me.FRM_DefineDR_Buttons = New RENVEVIA.AFTPanel()
     Me.BTN_NewDR = New System.Windows.Forms.Button()
     Me.BTN_RenameDR = New System.Windows.Forms.Button()
     Me.BTN_DeleteAllDR = New System.Windows.Forms.Button()
@@ -418,7 +418,7 @@ Partial Class SizingDesignRequirementsUC
     Me.FRM_DefineDR_Buttons.Controls.Add(Me.BTN_DeleteDR)
     Me.FRM_DefineDR_Buttons.Controls.Add(Me.BTN_DuplicateDR)
     Me.FRM_DefineDR_Buttons.Dock = System.Windows.Forms.DockStyle.Top
-    Me.FRM_DefineDR_Buttons.FrameStyle = RENVEVIA.RENVEVIAPanel.FrameStyleEnum.FixedSingle
+    Me.FRM_DefineDR_Buttons.FrameStyle = RENVEVIA.AFTPanel.FrameStyleEnum.FixedSingle
     Me.FRM_DefineDR_Buttons.GradientAngle = 90.0!
     Me.FRM_DefineDR_Buttons.GradientButtonHoverDark = System.Drawing.SystemColors.Control
     Me.FRM_DefineDR_Buttons.GradientButtonHoverLight = System.Drawing.SystemColors.Control

@@ -17,7 +17,7 @@ Partial Public Class SizingMethodUC
     Public WithEvents FRM_Gradient As System.Windows.Forms.GroupBox
     Public WithEvents TXT_AbsoluteFiniteDifference As System.Windows.Forms.TextBox
     Public WithEvents lbl_AbsoluteFiniteDifference As System.Windows.Forms.Label
-    Public WithEvents CMB_GradientMethod As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_GradientMethod As CodeBase.AFTComboBox
     Public WithEvents TXT_RelativeFiniteDifference As System.Windows.Forms.TextBox
     Public WithEvents lbl_GradientMethod As System.Windows.Forms.Label
     Public WithEvents lbl_RelativeFiniteDifference As System.Windows.Forms.Label
@@ -34,7 +34,7 @@ Partial Public Class SizingMethodUC
     Public WithEvents LBL_GARandomNumberSeed As System.Windows.Forms.Label
     Public WithEvents FRM_Population As System.Windows.Forms.GroupBox
     Public WithEvents TXT_GAPopulation As System.Windows.Forms.TextBox
-    Public WithEvents CMB_GANumDiscreteAboveOptimum As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_GANumDiscreteAboveOptimum As CodeBase.AFTComboBox
     Public WithEvents TXT_GAPopulationMultiplier As System.Windows.Forms.TextBox
     Public WithEvents LBL_GANumDiscreteAboveOptimum As System.Windows.Forms.Label
 
@@ -67,7 +67,7 @@ Partial Public Class SizingMethodUC
             ' The value is taken before BindStart so the earlier method can be found again after
             ' the rebuild; -1 means there is nothing to keep.
             If ( .SelectedIndex >= 0 ) Then
-                m = LST_OptimizationMethod.RENVEVIAListSelectedValue
+                m = LST_OptimizationMethod.AFTListSelectedValue
             Else
                 m = -1
             End If
@@ -82,35 +82,35 @@ Partial Public Class SizingMethodUC
                         Case 2, 3
                             ' Items are listed in the order 1, 3, 2, 4 while keeping their own
                             ' values, so code must select by value, never by position.
-                            .RENVEVIAListAdd(GetOptimizationMethodText(1, False), 1)
-                            .RENVEVIAListAdd(GetOptimizationMethodText(3, False), 3)
-                            .RENVEVIAListAdd(GetOptimizationMethodText(2, False), 2)
-                            .RENVEVIAListAdd(GetOptimizationMethodText(4, False), 4)
+                            .AFTListAdd(GetOptimizationMethodText(1, False), 1)
+                            .AFTListAdd(GetOptimizationMethodText(3, False), 3)
+                            .AFTListAdd(GetOptimizationMethodText(2, False), 2)
+                            .AFTListAdd(GetOptimizationMethodText(4, False), 4)
                     End Select
                     .BindEnd()
                     ' Method 1 is the default here until the earlier choice is put back below.
-                    .RENVEVIAListSetSelectedItem(GetOptimizationMethodText(1, False), True)
+                    .AFTListSetSelectedItem(GetOptimizationMethodText(1, False), True)
 
                 Case 1
                     Select Case GetOption(FRM_Optimize, -1)
                         Case 3
-                            .RENVEVIAListAdd(GetOptimizationMethodText(5, False), 5)
-                            .RENVEVIAListAdd(GetOptimizationMethodText(6, False), 6)
-                            .RENVEVIAListAdd(GetOptimizationMethodText(7, False), 7)
-                            .RENVEVIAListAdd(GetOptimizationMethodText(8, False), 8)
-                            .RENVEVIAListAdd(GetOptimizationMethodText(9, False), 9)
+                            .AFTListAdd(GetOptimizationMethodText(5, False), 5)
+                            .AFTListAdd(GetOptimizationMethodText(6, False), 6)
+                            .AFTListAdd(GetOptimizationMethodText(7, False), 7)
+                            .AFTListAdd(GetOptimizationMethodText(8, False), 8)
+                            .AFTListAdd(GetOptimizationMethodText(9, False), 9)
                             .BindEnd()
                             ' Method 6 is the default for this group.
-                            .RENVEVIAListSetSelectedItem(GetOptimizationMethodText(6, False), True)
+                            .AFTListSetSelectedItem(GetOptimizationMethodText(6, False), True)
                     End Select
             End Select
 
             .BindEnd()
             ' Only options 2 and up fill the list, so below that there is nothing to put back.
             If ((m >= 0) And (GetOption(FRM_Optimize, -1) >= 2)) Then
-                i = LST_OptimizationMethod.RENVEVIAListGetIndex(m)
+                i = LST_OptimizationMethod.AFTListGetIndex(m)
                 ' A method missing from the new list is dropped and the default stays selected.
-                If (i >= 0) Then .RENVEVIAListSetSelectedItem(.RENVEVIAList(.RENVEVIAListGetIndex(m)).Name, True)
+                If (i >= 0) Then .AFTListSetSelectedItem(.AFTList(.AFTListGetIndex(m)).Name, True)
             End If
         End With
     End Sub

@@ -674,7 +674,7 @@ Partial Friend Class SizingObjective_UC
     Private Sub BTN_Help_LockAftrRn_Click(ByVal sender As Object, ByVal e As EventArgs) Handles BTN_Help_LockAftrRn.Click
 
         Dim StrArray As String
-        StrArray = "In order to prevent the erasing of output results, which can occur as a result of changing settings, the " + GlobalDeclarations.RENVEVIAAppName + " ANS Module automatically locks all of the sizing panel settings after each run. To turn this feature off, please uncheck the checkbox."
+        StrArray = "In order to prevent the erasing of output results, which can occur as a result of changing settings, the " + GlobalDeclarations.AFTAppName + " ANS Module automatically locks all of the sizing panel settings after each run. To turn this feature off, please uncheck the checkbox."
 
         ShowMessage(StrArray, MessageBoxButtons.OK, MessageBoxIcon.Information, Me)
 

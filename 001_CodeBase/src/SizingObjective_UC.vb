@@ -44,8 +44,8 @@ Partial Class SizingObjective_UC
 
         With CMB_MinOrMax
             .BindStart()
-            .RENVEVIAListAdd("Minimize", 0)
-            .RENVEVIAListAdd("Maximize", 1)
+            .AFTListAdd("Minimize", 0)
+            .AFTListAdd("Maximize", 1)
             .BindEnd()
 
             ' This default is replaced in Load_OptimizationData by the stored MinMaxFlag.

@@ -21,16 +21,16 @@ Partial Friend Class SolutionControlForm
 	Public WithEvents FRM_MaxIterations As System.Windows.Forms.GroupBox
 	Public WithEvents TXT_MaximumPressureLimit As System.Windows.Forms.TextBox
 	Public WithEvents TXT_MinimumPressureLimit As System.Windows.Forms.TextBox
-	Public WithEvents CMB_PressureLimitUnits As RENVEVIAComboBox
+	Public WithEvents CMB_PressureLimitUnits As AFTComboBox
 	Public WithEvents LBL_MaximumPressureLimit As System.Windows.Forms.Label
 	Public WithEvents LBL_MinimumPressureLimit As System.Windows.Forms.Label
 	Public WithEvents FRM_GlobalPressureLimits As System.Windows.Forms.GroupBox
 	Public WithEvents TXT_LocalIterationTolerance As System.Windows.Forms.TextBox
-	Public WithEvents CMB_LocalIteration As RENVEVIAComboBox
+	Public WithEvents CMB_LocalIteration As AFTComboBox
 	Public WithEvents LBL_LocalIterationTolerance As System.Windows.Forms.Label
 	Public WithEvents LBL_LocalIteration As System.Windows.Forms.Label
 	Public WithEvents FRM_LocalIteration As System.Windows.Forms.GroupBox
-	Public WithEvents CMB_MatrixMethod As RENVEVIAComboBox
+	Public WithEvents CMB_MatrixMethod As AFTComboBox
 	Public WithEvents FRM_MatrixMethod As System.Windows.Forms.GroupBox
 	Public WithEvents CHK_KeepHistory As System.Windows.Forms.CheckBox
 	Public WithEvents TXT_ResistanceRelaxation As System.Windows.Forms.TextBox
@@ -43,7 +43,7 @@ Partial Friend Class SolutionControlForm
 	Public WithEvents LBL_PressureRelaxation As System.Windows.Forms.Label
 	Public WithEvents LBL_FlowRelaxation As System.Windows.Forms.Label
 	Public WithEvents FRM_Relax As System.Windows.Forms.GroupBox
-	Public WithEvents CMB_TemperatureLimitUnits As RENVEVIAComboBox
+	Public WithEvents CMB_TemperatureLimitUnits As AFTComboBox
 	Public WithEvents TXT_MinimumTemperatureLimit As System.Windows.Forms.TextBox
 	Public WithEvents TXT_MaximumTemperatureLimit As System.Windows.Forms.TextBox
 	Public WithEvents LBL_MinimumTemperatureLimit As System.Windows.Forms.Label

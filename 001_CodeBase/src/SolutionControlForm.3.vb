@@ -16,7 +16,7 @@ Partial Friend Class SolutionControlForm
 		If CSingle(With_1.Text) > 0 And CSingle(With_1.Text) < 0.009999 Then
 			Message = "The Flow Rate Relaxation of " & With_1.TEXT & " is less than the recommended minimum value of 0.01."
 			Message = Message & " Are you sure you want to use " & With_1.TEXT & "?"
-			Response = MsgBox(Message, MsgBoxStyle.Question + MsgBoxStyle.YesNo, RENVEVIAAppName)
+			Response = MsgBox(Message, MsgBoxStyle.Question + MsgBoxStyle.YesNo, AFTAppName)
 			If Response = MsgBoxResult.No Then
 				' Answering No puts back the recommended minimum, reselects it and skips the
 				' magnitude check, so CloseFormFlag is left unchanged.
@@ -49,7 +49,7 @@ Partial Friend Class SolutionControlForm
 			Message = "The Pressure Relaxation of " & With_1.TEXT & " is not equal to either of the two recommended values of 0.5 or 1."
 			Message = Message & " This will likely cause the model to not converge."
 			Message = Message & " Are you sure you want to use " & With_1.TEXT & "?"
-			Response = MsgBox(Message, MsgBoxStyle.Question + MsgBoxStyle.YesNo, RENVEVIAAppName)
+			Response = MsgBox(Message, MsgBoxStyle.Question + MsgBoxStyle.YesNo, AFTAppName)
 			If Response = MsgBoxResult.No Then
 				' Answering No resets the box to 0.5, not 1, and skips the magnitude check.
 				With_1.Text = "0.5"
@@ -76,7 +76,7 @@ Partial Friend Class SolutionControlForm
 		Dim Message As String
 		Message = "Setting current window solution control preferences as the default will erase all previous user default settings."
 		Message = Message & " Are you sure you want to change the user defaults?"
-		Response = MsgBox(Message, MsgBoxStyle.Question + MsgBoxStyle.YesNo, RENVEVIAAppName)
+		Response = MsgBox(Message, MsgBoxStyle.Question + MsgBoxStyle.YesNo, AFTAppName)
 		' Answering No leaves the stored defaults and SolutionData untouched.
 		If Response = MsgBoxResult.No Then Exit Sub
 
@@ -129,10 +129,10 @@ Partial Friend Class SolutionControlForm
         With Me.CMB_MatrixMethod
             .BindStart()
             For cnt = 0 To 2
-                .RENVEVIAListAdd(GetMatrixMethodText(cnt), cnt)
+                .AFTListAdd(GetMatrixMethodText(cnt), cnt)
             Next cnt
             .BindEnd()
-            .SelectedIndex = Me.CMB_MatrixMethod.RENVEVIAListGetIndex(0)
+            .SelectedIndex = Me.CMB_MatrixMethod.AFTListGetIndex(0)
         End With
 
         Dim X As Boolean
@@ -420,7 +420,7 @@ Partial Friend Class SolutionControlForm
 		' KeepHistory is cast directly, so 0 is Unchecked, 1 is Checked and 2 is Indeterminate.
 		Me.CHK_KeepHistory.CheckState = CType(SolutionData.KeepHistory, CheckState)
 		
-		Me.CMB_MatrixMethod.SelectedIndex = Me.CMB_MatrixMethod.RENVEVIAListGetIndex(SolutionData.MatrixMethod)
+		Me.CMB_MatrixMethod.SelectedIndex = Me.CMB_MatrixMethod.AFTListGetIndex(SolutionData.MatrixMethod)
         ' A value of zero or less leaves the box as it was.
         If SolutionData.MaxIterBetweenFlowChangeLowering > 0 Then
             TXT_AutoDetect.Text = ToSTR(SolutionData.MaxIterBetweenFlowChangeLowering)

@@ -264,7 +264,7 @@ Partial Friend Class SolutionControlForm
         ' This stores the CheckState value (0, 1 or 2), not a Boolean.
         COMPDATA.SolutionData.KeepHistory = CHK_KeepHistory.CheckState
 
-        COMPDATA.SolutionData.MatrixMethod = CMB_MatrixMethod.RENVEVIAListSelectedValue
+        COMPDATA.SolutionData.MatrixMethod = CMB_MatrixMethod.AFTListSelectedValue
 
         ' A blank field stores 0.
         If Len(TXT_AutoDetect.Text) > 0 Then

@@ -17,20 +17,20 @@ Partial Friend Class SprayForm
     Public WithEvents BTN_DAAll As System.Windows.Forms.Button
     Public WithEvents BTN_DANone As System.Windows.Forms.Button
     Public WithEvents BTN_DAManager As System.Windows.Forms.Button
-    Public WithEvents LST_DesignAlerts As RENVEVIACheckedListBox
+    Public WithEvents LST_DesignAlerts As AFTCheckedListBox
 
     ''' <summary>
     ''' Each c-prefixed property below hands one of this form's controls to the shared junction,
     ''' curve and transient code through the implemented interfaces. Returning the real control lets
     ''' that code read and write the form directly.
     ''' </summary>
-    Public ReadOnly Property cCMB_CustomList() As RENVEVIAComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_CustomList
+    Public ReadOnly Property cCMB_CustomList() As AFTComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_CustomList
         Get
             cCMB_CustomList = CMB_CustomList
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_Name() As RENVEVIAComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_Name
+    Public ReadOnly Property cCMB_Name() As AFTComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_Name
         Get
             cCMB_Name = CMB_Name
         End Get
@@ -104,25 +104,25 @@ Partial Friend Class SprayForm
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_ElevationUnits() As RENVEVIAComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_ElevationUnits
+    Public ReadOnly Property cCMB_ElevationUnits() As AFTComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_ElevationUnits
         Get
             cCMB_ElevationUnits = CMB_ElevationUnits
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_IconSize() As RENVEVIAComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_IconSize
+    Public ReadOnly Property cCMB_IconSize() As AFTComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_IconSize
         Get
             cCMB_IconSize = CMB_IconSize
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_InitialPressureUnits() As RENVEVIAComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_InitialPressureUnits
+    Public ReadOnly Property cCMB_InitialPressureUnits() As AFTComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_InitialPressureUnits
         Get
             cCMB_InitialPressureUnits = CMB_InitialPressureUnits
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_InitialTemperatureUnits() As RENVEVIAComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_InitialTemperatureUnits
+    Public ReadOnly Property cCMB_InitialTemperatureUnits() As AFTComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_InitialTemperatureUnits
         Get
             cCMB_InitialTemperatureUnits = CMB_InitialTemperatureUnits
         End Get
@@ -247,9 +247,9 @@ Partial Friend Class SprayForm
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_BaseAreaType() As RENVEVIAComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_BaseAreaType
+    Public ReadOnly Property cCMB_BaseAreaType() As AFTComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_BaseAreaType
         Get
-            cCMB_BaseAreaType = New RENVEVIAComboBox()
+            cCMB_BaseAreaType = New AFTComboBox()
         End Get
     End Property
 
@@ -259,9 +259,9 @@ Partial Friend Class SprayForm
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_UserBaseAreaUnits() As RENVEVIAComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_UserBaseAreaUnits
+    Public ReadOnly Property cCMB_UserBaseAreaUnits() As AFTComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_UserBaseAreaUnits
         Get
-            cCMB_UserBaseAreaUnits = New RENVEVIAComboBox()
+            cCMB_UserBaseAreaUnits = New AFTComboBox()
         End Get
     End Property
 
@@ -363,11 +363,11 @@ Partial Friend Class SprayForm
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_TransientModel() As RENVEVIAComboBox Implements JUNCTION.iCommonJunctionTransientform.cCMB_TransientModel
+    Public ReadOnly Property cCMB_TransientModel() As AFTComboBox Implements JUNCTION.iCommonJunctionTransientform.cCMB_TransientModel
         Get
-            ' This form has no transient model combo. A fresh RENVEVIAComboBox is returned on each
+            ' This form has no transient model combo. A fresh AFTComboBox is returned on each
             ' read, so any selection made on it is not kept.
-            cCMB_TransientModel = New RENVEVIAComboBox()
+            cCMB_TransientModel = New AFTComboBox()
         End Get
     End Property
 
@@ -460,13 +460,13 @@ Partial Friend Class SprayForm
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_EventParameter_FirstEvent() As RENVEVIAComboBox Implements JUNCTION.iCommonJunctionTransientform.cCMB_EventParameter_FirstEvent
+    Public ReadOnly Property cCMB_EventParameter_FirstEvent() As AFTComboBox Implements JUNCTION.iCommonJunctionTransientform.cCMB_EventParameter_FirstEvent
         Get
             cCMB_EventParameter_FirstEvent = CMB_EventParameter_FirstEvent
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_EventOperator_FirstEvent() As RENVEVIAComboBox Implements JUNCTION.iCommonJunctionTransientform.cCMB_EventOperator_FirstEvent
+    Public ReadOnly Property cCMB_EventOperator_FirstEvent() As AFTComboBox Implements JUNCTION.iCommonJunctionTransientform.cCMB_EventOperator_FirstEvent
         Get
             cCMB_EventOperator_FirstEvent = CMB_EventOperator_FirstEvent
         End Get
@@ -478,31 +478,31 @@ Partial Friend Class SprayForm
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_EventValueUnits_FirstEvent() As RENVEVIAComboBox Implements JUNCTION.iCommonJunctionTransientform.cCMB_EventValueUnits_FirstEvent
+    Public ReadOnly Property cCMB_EventValueUnits_FirstEvent() As AFTComboBox Implements JUNCTION.iCommonJunctionTransientform.cCMB_EventValueUnits_FirstEvent
         Get
             cCMB_EventValueUnits_FirstEvent = CMB_EventValueUnits_FirstEvent
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_EventFirstObject_FirstEvent() As RENVEVIAComboBox Implements JUNCTION.iCommonJunctionTransientform.cCMB_EventFirstObject_FirstEvent
+    Public ReadOnly Property cCMB_EventFirstObject_FirstEvent() As AFTComboBox Implements JUNCTION.iCommonJunctionTransientform.cCMB_EventFirstObject_FirstEvent
         Get
             cCMB_EventFirstObject_FirstEvent = CMB_EventFirstObject_FirstEvent
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_EventFirstLocation_FirstEvent() As RENVEVIAComboBox Implements JUNCTION.iCommonJunctionTransientform.cCMB_EventFirstLocation_FirstEvent
+    Public ReadOnly Property cCMB_EventFirstLocation_FirstEvent() As AFTComboBox Implements JUNCTION.iCommonJunctionTransientform.cCMB_EventFirstLocation_FirstEvent
         Get
             cCMB_EventFirstLocation_FirstEvent = CMB_EventFirstLocation_FirstEvent
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_EventSecondObject_FirstEvent() As RENVEVIAComboBox Implements JUNCTION.iCommonJunctionTransientform.cCMB_EventSecondObject_FirstEvent
+    Public ReadOnly Property cCMB_EventSecondObject_FirstEvent() As AFTComboBox Implements JUNCTION.iCommonJunctionTransientform.cCMB_EventSecondObject_FirstEvent
         Get
             cCMB_EventSecondObject_FirstEvent = CMB_EventSecondObject_FirstEvent
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_EventSecondLocation_FirstEvent() As RENVEVIAComboBox Implements JUNCTION.iCommonJunctionTransientform.cCMB_EventSecondLocation_FirstEvent
+    Public ReadOnly Property cCMB_EventSecondLocation_FirstEvent() As AFTComboBox Implements JUNCTION.iCommonJunctionTransientform.cCMB_EventSecondLocation_FirstEvent
         Get
             cCMB_EventSecondLocation_FirstEvent = CMB_EventSecondLocation_FirstEvent
         End Get
@@ -550,13 +550,13 @@ Partial Friend Class SprayForm
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_EventParameter_SecondEvent() As RENVEVIAComboBox Implements JUNCTION.iCommonJunctionTransientform.cCMB_EventParameter_SecondEvent
+    Public ReadOnly Property cCMB_EventParameter_SecondEvent() As AFTComboBox Implements JUNCTION.iCommonJunctionTransientform.cCMB_EventParameter_SecondEvent
         Get
             cCMB_EventParameter_SecondEvent = CMB_EventParameter_SecondEvent
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_EventOperator_SecondEvent() As RENVEVIAComboBox Implements JUNCTION.iCommonJunctionTransientform.cCMB_EventOperator_SecondEvent
+    Public ReadOnly Property cCMB_EventOperator_SecondEvent() As AFTComboBox Implements JUNCTION.iCommonJunctionTransientform.cCMB_EventOperator_SecondEvent
         Get
             cCMB_EventOperator_SecondEvent = CMB_EventOperator_SecondEvent
         End Get
@@ -568,31 +568,31 @@ Partial Friend Class SprayForm
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_EventValueUnits_SecondEvent() As RENVEVIAComboBox Implements JUNCTION.iCommonJunctionTransientform.cCMB_EventValueUnits_SecondEvent
+    Public ReadOnly Property cCMB_EventValueUnits_SecondEvent() As AFTComboBox Implements JUNCTION.iCommonJunctionTransientform.cCMB_EventValueUnits_SecondEvent
         Get
             cCMB_EventValueUnits_SecondEvent = CMB_EventValueUnits_SecondEvent
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_EventFirstObject_SecondEvent() As RENVEVIAComboBox Implements JUNCTION.iCommonJunctionTransientform.cCMB_EventFirstObject_SecondEvent
+    Public ReadOnly Property cCMB_EventFirstObject_SecondEvent() As AFTComboBox Implements JUNCTION.iCommonJunctionTransientform.cCMB_EventFirstObject_SecondEvent
         Get
             cCMB_EventFirstObject_SecondEvent = CMB_EventFirstObject_SecondEvent
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_EventFirstLocation_SecondEvent() As RENVEVIAComboBox Implements JUNCTION.iCommonJunctionTransientform.cCMB_EventFirstLocation_SecondEvent
+    Public ReadOnly Property cCMB_EventFirstLocation_SecondEvent() As AFTComboBox Implements JUNCTION.iCommonJunctionTransientform.cCMB_EventFirstLocation_SecondEvent
         Get
             cCMB_EventFirstLocation_SecondEvent = CMB_EventFirstLocation_SecondEvent
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_EventSecondObject_SecondEvent() As RENVEVIAComboBox Implements JUNCTION.iCommonJunctionTransientform.cCMB_EventSecondObject_SecondEvent
+    Public ReadOnly Property cCMB_EventSecondObject_SecondEvent() As AFTComboBox Implements JUNCTION.iCommonJunctionTransientform.cCMB_EventSecondObject_SecondEvent
         Get
             cCMB_EventSecondObject_SecondEvent = CMB_EventSecondObject_SecondEvent
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_EventSecondLocation_SecondEvent() As RENVEVIAComboBox Implements JUNCTION.iCommonJunctionTransientform.cCMB_EventSecondLocation_SecondEvent
+    Public ReadOnly Property cCMB_EventSecondLocation_SecondEvent() As AFTComboBox Implements JUNCTION.iCommonJunctionTransientform.cCMB_EventSecondLocation_SecondEvent
         Get
             cCMB_EventSecondLocation_SecondEvent = CMB_EventSecondLocation_SecondEvent
         End Get

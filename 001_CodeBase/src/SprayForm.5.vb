@@ -302,31 +302,31 @@ Partial Friend Class SprayForm
                             ' A negative EventParameter means no event was stored, so the event
                             ' combos keep whatever selection they already had.
                             If .EventParameter(iCount) >= 0 Then
-                                ' RENVEVIAListGetIndex gives a negative index when the stored value
+                                ' AFTListGetIndex gives a negative index when the stored value
                                 ' is not in the list, and then the selection is left unchanged.
-                                i = CMB_EventParameter_FirstEvent.RENVEVIAListGetIndex(.EventParameter(iCount))
+                                i = CMB_EventParameter_FirstEvent.AFTListGetIndex(.EventParameter(iCount))
                                 If i >= 0 Then CType(CMB_EventParameter_FirstEvent, ComboBox).SelectedIndex = i
 
-                                i = CMB_EventOperator_FirstEvent.RENVEVIAListGetIndex(.EventOperator(iCount))
+                                i = CMB_EventOperator_FirstEvent.AFTListGetIndex(.EventOperator(iCount))
                                 If i >= 0 Then CType(CMB_EventOperator_FirstEvent, ComboBox).SelectedIndex = i
 
                                 bChanged = Change_ComboBox_ListIndex(CMB_EventValueUnits_FirstEvent, .EventValueUnits(iCount), False, False, False)
                                 If bChanged Then TXT_EventValue_FirstEvent.Text = ToSTR(.EventValue(iCount))
 
-                                i = CMB_EventFirstLocation_FirstEvent.RENVEVIAListGetIndex(.EventFirstLocation(iCount))
+                                i = CMB_EventFirstLocation_FirstEvent.AFTListGetIndex(.EventFirstLocation(iCount))
                                 If i >= 0 Then
                                     CType(CMB_EventFirstLocation_FirstEvent, ComboBox).SelectedIndex = i
                                 End If
 
-                                i = CMB_EventFirstObject_FirstEvent.RENVEVIAListGetIndex(.EventFirstObject(iCount))
+                                i = CMB_EventFirstObject_FirstEvent.AFTListGetIndex(.EventFirstObject(iCount))
                                 If i >= 0 Then CType(CMB_EventFirstObject_FirstEvent, ComboBox).SelectedIndex = i
 
-                                i = CMB_EventSecondLocation_FirstEvent.RENVEVIAListGetIndex(.EventSecondLocation(iCount))
+                                i = CMB_EventSecondLocation_FirstEvent.AFTListGetIndex(.EventSecondLocation(iCount))
                                 If i >= 0 Then
                                     CType(CMB_EventSecondLocation_FirstEvent, ComboBox).SelectedIndex = i
                                 End If
 
-                                i = CMB_EventSecondObject_FirstEvent.RENVEVIAListGetIndex(.EventSecondObject(iCount))
+                                i = CMB_EventSecondObject_FirstEvent.AFTListGetIndex(.EventSecondObject(iCount))
                                 If i >= 0 Then CType(CMB_EventSecondObject_FirstEvent, ComboBox).SelectedIndex = i
                             End If
                         End If
@@ -335,29 +335,29 @@ Partial Friend Class SprayForm
                             Call LoadEventsinCombo(CMB_EventParameter_SecondEvent)
 
                             If .EventParameter(iCount) >= 0 Then
-                                i = CMB_EventParameter_SecondEvent.RENVEVIAListGetIndex(.EventParameter(iCount))
+                                i = CMB_EventParameter_SecondEvent.AFTListGetIndex(.EventParameter(iCount))
                                 If i >= 0 Then CType(CMB_EventParameter_SecondEvent, ComboBox).SelectedIndex = i
 
-                                i = CMB_EventOperator_SecondEvent.RENVEVIAListGetIndex(.EventOperator(iCount))
+                                i = CMB_EventOperator_SecondEvent.AFTListGetIndex(.EventOperator(iCount))
                                 If i >= 0 Then CType(CMB_EventOperator_SecondEvent, ComboBox).SelectedIndex = i
 
                                 bChanged = Change_ComboBox_ListIndex(CMB_EventValueUnits_SecondEvent, .EventValueUnits(iCount), False, False, False)
                                 If bChanged Then TXT_EventValue_SecondEvent.Text = ToSTR(.EventValue(iCount))
 
-                                i = CMB_EventFirstLocation_SecondEvent.RENVEVIAListGetIndex(.EventFirstLocation(iCount))
+                                i = CMB_EventFirstLocation_SecondEvent.AFTListGetIndex(.EventFirstLocation(iCount))
                                 If i >= 0 Then
                                     CType(CMB_EventFirstLocation_SecondEvent, ComboBox).SelectedIndex = i
                                 End If
 
-                                i = CMB_EventFirstObject_SecondEvent.RENVEVIAListGetIndex(.EventFirstObject(iCount))
+                                i = CMB_EventFirstObject_SecondEvent.AFTListGetIndex(.EventFirstObject(iCount))
                                 If i >= 0 Then CType(CMB_EventFirstObject_SecondEvent, ComboBox).SelectedIndex = i
 
-                                i = CMB_EventSecondLocation_SecondEvent.RENVEVIAListGetIndex(.EventSecondLocation(iCount))
+                                i = CMB_EventSecondLocation_SecondEvent.AFTListGetIndex(.EventSecondLocation(iCount))
                                 If i >= 0 Then
                                     CType(CMB_EventSecondLocation_SecondEvent, ComboBox).SelectedIndex = i
                                 End If
 
-                                i = CMB_EventSecondObject_SecondEvent.RENVEVIAListGetIndex(.EventSecondObject(iCount))
+                                i = CMB_EventSecondObject_SecondEvent.AFTListGetIndex(.EventSecondObject(iCount))
                                 If i >= 0 Then CType(CMB_EventSecondObject_SecondEvent, ComboBox).SelectedIndex = i
                             End If
                         End If
@@ -374,9 +374,9 @@ Partial Friend Class SprayForm
                     If i >= 0 Then LST_Constraints.SetItemChecked(i, True)
                 Next iCount
                 ' The select buttons are enabled only when the list has at least one item.
-                Me.BTN_SelectConstraint_All.Enabled = (LST_Constraints.RENVEVIAList.Count > 0)
-                Me.BTN_SelectConstraint_None.Enabled = (LST_Constraints.RENVEVIAList.Count > 0)
-                Me.BTN_SelectConstraint_Invert.Enabled = (LST_Constraints.RENVEVIAList.Count > 0)
+                Me.BTN_SelectConstraint_All.Enabled = (LST_Constraints.AFTList.Count > 0)
+                Me.BTN_SelectConstraint_None.Enabled = (LST_Constraints.AFTList.Count > 0)
+                Me.BTN_SelectConstraint_Invert.Enabled = (LST_Constraints.AFTList.Count > 0)
             End If
 
             Call ClearOptions(Me.FRM_Sizing)

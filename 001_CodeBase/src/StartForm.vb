@@ -75,12 +75,12 @@ Friend Class StartForm
                 ' EXE_Mode was forced to True just above, so any mismatch always ends here. End
                 ' stops the application at once, and no later startup step runs.
                 If LicenseError <> 0 And EXE_Mode Then
-                    MsgBox("One or more application files are corrupted. Please rerun setup.", MsgBoxStyle.Critical, RENVEVIAAppName)
+                    MsgBox("One or more application files are corrupted. Please rerun setup.", MsgBoxStyle.Critical, AFTAppName)
                     End
                 End If
             Catch ex As Exception
                 If GeneralDebugFlag = gendebugEnum.gendebugStatup Then WriteDebugLineToFile("In MatLib catch", 0)
-                MsgBox("One or more application files are corrupted or are not found . Please rerun setup.", MsgBoxStyle.Critical, RENVEVIAAppName)
+                MsgBox("One or more application files are corrupted or are not found . Please rerun setup.", MsgBoxStyle.Critical, AFTAppName)
                 End
             End Try
 
@@ -94,10 +94,10 @@ Friend Class StartForm
             ' spaces stay joined. A line ending in .EXE means no file was passed. Otherwise
             ' everything after the first ".EXE " is the model path: C:\Apps\Arrow.exe D:\m\a.aro
             ' gives D:\m\a.aro.
-            If ToUpperRENVEVIA(InLine.Trim).EndsWith(".EXE") Then
+            If ToUpperAFT(InLine.Trim).EndsWith(".EXE") Then
                 InLine = ""
             Else
-                InLine = InLine.Substring(ToUpperRENVEVIA(InLine).IndexOf(".EXE ") + 5)
+                InLine = InLine.Substring(ToUpperAFT(InLine).IndexOf(".EXE ") + 5)
             End If
 
 
@@ -420,7 +420,7 @@ Friend Class StartForm
 
                                 Msg = "Do you want Output Control parameters to use the preferred units?"
 
-                                Answer = MsgBox(Msg, MsgBoxStyle.Question + MsgBoxStyle.YesNo, RENVEVIAAppName)
+                                Answer = MsgBox(Msg, MsgBoxStyle.Question + MsgBoxStyle.YesNo, AFTAppName)
                             End If
                             With .FastTrackOptions
                                 Call ResetUnitSystem(.UnitType, .MetricDefaults)
@@ -588,16 +588,16 @@ BMP_Prob:
 
         If GeneralDebugFlag = gendebugEnum.gendebugStatup Then WriteDebugLineToFile("Checking to see if " & MatlibFileName & " exists", 0)
         If FileExists(MatlibFileName) = False Then
-            Title = "Please copy the matrix library file '" & MatlibFileName & "' to the folder where " & RENVEVIAAppName & " is located and register it using 'regsvr32'."
-            MsgBox(Title, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+            Title = "Please copy the matrix library file '" & MatlibFileName & "' to the folder where " & AFTAppName & " is located and register it using 'regsvr32'."
+            MsgBox(Title, MsgBoxStyle.Exclamation, AFTAppName)
             End
         Else
-            Title = "The matrix library file '" & MatlibFileName & "' in the " & RENVEVIAAppName & " folder is not registered. Would you like to try to register it now?"
-            LicenseError = MsgBox(Title, MsgBoxStyle.YesNo + MsgBoxStyle.Question, RENVEVIAAppName)
+            Title = "The matrix library file '" & MatlibFileName & "' in the " & AFTAppName & " folder is not registered. Would you like to try to register it now?"
+            LicenseError = MsgBox(Title, MsgBoxStyle.YesNo + MsgBoxStyle.Question, AFTAppName)
             If LicenseError = MsgBoxResult.No Then
                 Title = "Please register the matrix library file '" & MatlibFileName & " using 'regsvr32'."
 
-                MsgBox(Title, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+                MsgBox(Title, MsgBoxStyle.Exclamation, AFTAppName)
                 End
             End If
             Title = "regsvr32 /s " & MatlibFileName
@@ -605,7 +605,7 @@ BMP_Prob:
             If GeneralDebugFlag = gendebugEnum.gendebugStatup Then WriteDebugLineToFile("Regsvr32 returned " & ToSTR(Value), 0)
             If Value = 0 Then      ' DLL try to register failed. Inform User
                 Title = "The DLL failed to register property. Please register the matrix library file '" & MatlibFileName & " using 'regsvr32'."
-                MsgBox(Title, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+                MsgBox(Title, MsgBoxStyle.Exclamation, AFTAppName)
                 End
             End If
             Shellid = 0
@@ -658,7 +658,7 @@ BMP_Prob:
             'copy the app ini file
             fnum1 = FreeFile()
             FileOpen(fnum1, INI_FileName, OpenMode.Output)
-            PrintLine(fnum1, ToUpperRENVEVIA(RENVEVIAAppNameVer) & " INI FILE")
+            PrintLine(fnum1, ToUpperAFT(AFTAppNameVer) & " INI FILE")
 
             TestFileName = PathObj(11).FileNameAndPath
             If FileExists(TestFileName) Then
@@ -717,7 +717,7 @@ BMP_Prob:
             Else
                 fnum1 = FreeFile()
                 FileOpen(fnum1, UserData_FileName, OpenMode.Output)
-                PrintLine(fnum1, ToUpperRENVEVIA(RENVEVIAAppName) & " LOCAL USER DATABASE")
+                PrintLine(fnum1, ToUpperAFT(AFTAppName) & " LOCAL USER DATABASE")
                 FileClose(fnum1)
             End If
         End If
@@ -790,7 +790,7 @@ BMP_Prob:
                 If InputFound > 0 Then
                     ' Any other SysFilesInstalled value, or a missing entry or section, leaves
                     ' NInstall True and leads to the prompt.
-                    If ToUpperRENVEVIA(Value1) = "LOCAL" Or ToUpperRENVEVIA(Value1) = "NETWORK" Then
+                    If ToUpperAFT(Value1) = "LOCAL" Or ToUpperAFT(Value1) = "NETWORK" Then
                         NInstall = False
                     End If
                 End If
@@ -808,14 +808,14 @@ BMP_Prob:
             .ShowCancel = False
             .ShowRemember = False
             .HelpID = 566
-            Temp = "This appears to be the first time " & RENVEVIAAppName & " has been run on this client."
-            Temp = Temp & " The system files need to be registered locally in order for " & RENVEVIAAppName & " to run properly."
+            Temp = "This appears to be the first time " & AFTAppName & " has been run on this client."
+            Temp = Temp & " The system files need to be registered locally in order for " & AFTAppName & " to run properly."
             Temp = Temp & " This is done by running the ClientSetup located on the network."
             Temp = Temp & vbCrLf & vbCrLf & "What would you like to do?"
             .LBL_GeneralOptions.Text = Temp
             .NumOptions = 2
-            .OPT_GeneralOptions_Option1.Text = "Stop loading " & RENVEVIAAppName & "."
-            .OPT_GeneralOptions_Option2.Text = "Continue loading " & RENVEVIAAppName & "."
+            .OPT_GeneralOptions_Option1.Text = "Stop loading " & AFTAppName & "."
+            .OPT_GeneralOptions_Option2.Text = "Continue loading " & AFTAppName & "."
             .OPT_GeneralOptions_Option1.Checked = True
             .ArrangeForm(False)
             Result = .ShowDialog()
@@ -838,9 +838,9 @@ BMP_Prob:
     End Sub
 
     Private Sub InitialInfo()
-        FORMMDI.Text = RENVEVIAAppName
+        FORMMDI.Text = AFTAppName
 
-        FORMMenus.tb_Help_About.Text = "&About " & RENVEVIAAppName & "..."
+        FORMMenus.tb_Help_About.Text = "&About " & AFTAppName & "..."
         FORMMenus.tb_Help_Overview.Text = "RENVEVIA " & AppName & " &Overview..."
         FORMMenus.tb_Help_HowtoOrder.Text = "&How to Order RENVEVIA " & AppName & "..."
         FORMMenus.tb_Help_WebLatest_Release.Text = "Internet: &Latest Release..."

@@ -497,19 +497,19 @@ Friend Class Start_Form
 
             'Set Up Global Objects  
             'Objects are used before loading forms!
-            AllJctTypeObj = New JunctionCommon
+            AllJctTypeObj = New CJctCommon
             ' These template objects are built before the main window because it uses them while
             ' loading.
             AllJctTypeObj.SetObjWithAllJctTypes()
             AllJctTypeObj.ThisIsATempObj = True
 
             'set up the general standard pipe data
-            GeneralPipeDataObj = New Pipe_Cls
+            GeneralPipeDataObj = New CPipe
             GeneralPipeDataObj.ThisIsATempObj = True
 
             ' Slot 0 exists so code reading PipeObj(0) has an object before any project is loaded.
             ReDim PipeObj(0)
-            PipeObj(0) = New Pipe_Cls
+            PipeObj(0) = New CPipe
 
             'Initialize language used by the program
             LanguageObj = New Language(LanguageNames.English, True, "")

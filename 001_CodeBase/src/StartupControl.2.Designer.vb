@@ -1,9 +1,9 @@
 Partial Class StartupControl
     Inherits System.Windows.Forms.Form
 
-    Friend WithEvents PNL_Banner As RENVEVIAPanel
-    Friend WithEvents PNL_OpenModel As RENVEVIAPanel
-    Friend WithEvents PNL_OpenModelBanner As RENVEVIAPanel
+    Friend WithEvents PNL_Banner As AFTPanel
+    Friend WithEvents PNL_OpenModel As AFTPanel
+    Friend WithEvents PNL_OpenModelBanner As AFTPanel
     Friend WithEvents BTN_BrowseToFile As System.Windows.Forms.Button
     Friend WithEvents LBL_OtherFilesHeader As System.Windows.Forms.Label
     Friend WithEvents LLBL_File3 As System.Windows.Forms.LinkLabel
@@ -13,16 +13,16 @@ Partial Class StartupControl
     Friend WithEvents LLBL_File5 As System.Windows.Forms.LinkLabel
     Friend WithEvents LLBL_File4 As System.Windows.Forms.LinkLabel
     Friend WithEvents BTN_ShowExamples As System.Windows.Forms.Button
-    Friend WithEvents PNL_GettingStarted As RENVEVIAPanel
+    Friend WithEvents PNL_GettingStarted As AFTPanel
     Friend WithEvents LLBL_OnlineTutorials As System.Windows.Forms.LinkLabel
     Friend WithEvents LBL_QuickStartHeader As System.Windows.Forms.Label
     Friend WithEvents LLBL_QuickStartEnglish As System.Windows.Forms.LinkLabel
     Friend WithEvents LBL_UserSetupHeader As System.Windows.Forms.Label
-    Friend WithEvents PNL_GettingStartedBanner As RENVEVIAPanel
-    Friend WithEvents PNL_FastTrack As RENVEVIAPanel
+    Friend WithEvents PNL_GettingStartedBanner As AFTPanel
+    Friend WithEvents PNL_FastTrack As AFTPanel
     Friend WithEvents LBL_WorkingFluidHeader As System.Windows.Forms.Label
     Friend WithEvents LBL_UnitsHeader As System.Windows.Forms.Label
-    Friend WithEvents PNL_FastTrackBanner As RENVEVIAPanel
+    Friend WithEvents PNL_FastTrackBanner As AFTPanel
     Friend WithEvents LLBL_CustomSetup As System.Windows.Forms.LinkLabel
     Friend WithEvents LLBL_LatestRelease As System.Windows.Forms.LinkLabel
     Friend WithEvents LLBL_QSVideoSI As System.Windows.Forms.LinkLabel
@@ -51,8 +51,8 @@ Partial Class StartupControl
     Friend WithEvents CHK_SetDefaultUnits As System.Windows.Forms.CheckBox
     Friend WithEvents OPT_NoFluid As System.Windows.Forms.RadioButton
     Friend WithEvents OPT_UnitSystem_BothMetric As System.Windows.Forms.RadioButton
-    Friend WithEvents CMB_RecentFluids As RENVEVIAComboBox
-    Friend WithEvents CMB_TemperatureUnits As RENVEVIAComboBox
+    Friend WithEvents CMB_RecentFluids As AFTComboBox
+    Friend WithEvents CMB_TemperatureUnits As AFTComboBox
     Friend WithEvents PNL_FastTrackContainer As System.Windows.Forms.Panel
     Friend WithEvents PNL_GettingStartedContainer As System.Windows.Forms.Panel
     Friend WithEvents PNL_OpenModelContainer As System.Windows.Forms.Panel

@@ -98,7 +98,7 @@ Partial Public Class StartupControl
    End Sub
 
    Private Sub FillRecientFluidTempInputs()
-      Dim Index As Integer = CMB_RecentFluids.RENVEVIAListSelectedValue
+      Dim Index As Integer = CMB_RecentFluids.AFTListSelectedValue
       ' Only indexes above zero are looked up in RecentFluidList; zero or below just clears the
       ' temperature.
       If Index > 0 Then
@@ -131,29 +131,29 @@ Partial Public Class StartupControl
       If OPT_UnitSystem_US.Checked Then 'english only
          ' Units are numbered from 1, and each entry keeps that family index as its value.
          For I = 1 To UF.NumUnits
-            If UF.UnitType(I).UnitSystem = unitsystemEnglish Then CMB_TemperatureUnits.RENVEVIAListAdd(UF.UnitType(I).Name, I)
+            If UF.UnitType(I).UnitSystem = unitsystemEnglish Then CMB_TemperatureUnits.AFTListAdd(UF.UnitType(I).Name, I)
          Next I
       ElseIf OPT_UnitSystem_Metric.Checked Then 'SI only
          For I = 1 To UF.NumUnits
-            If UF.UnitType(I).UnitSystem = unitsystemSI Then CMB_TemperatureUnits.RENVEVIAListAdd(UF.UnitType(I).Name, I)
+            If UF.UnitType(I).UnitSystem = unitsystemSI Then CMB_TemperatureUnits.AFTListAdd(UF.UnitType(I).Name, I)
          Next I
       ElseIf OPT_UnitSystem_BothUS.Checked Or OPT_UnitSystem_BothMetric.Checked Then 'Both
          For I = 1 To UF.NumUnits
-            CMB_TemperatureUnits.RENVEVIAListAdd(UF.UnitType(I).Name, I)
+            CMB_TemperatureUnits.AFTListAdd(UF.UnitType(I).Name, I)
          Next I
       End If
       CMB_TemperatureUnits.BindEnd()
       ' Metric and Both-Metric fall to the SI default. If the default unit is not in the list, the
       ' first entry is used; an empty list leaves the selection untouched.
       If OPT_UnitSystem_US.Checked Or OPT_UnitSystem_BothUS.Checked Then
-         Idx = CMB_TemperatureUnits.RENVEVIAListGetIndex(UF(unitsystemEnglish))
+         Idx = CMB_TemperatureUnits.AFTListGetIndex(UF(unitsystemEnglish))
       Else
-         Idx = CMB_TemperatureUnits.RENVEVIAListGetIndex(UF(unitsystemSI))
+         Idx = CMB_TemperatureUnits.AFTListGetIndex(UF(unitsystemSI))
       End If
       If Idx >= 0 Then
-         CMB_TemperatureUnits.SelectedItem = CMB_TemperatureUnits.RENVEVIAList(Idx)
-      ElseIf CMB_TemperatureUnits.RENVEVIAList.Count > 0 Then
-         CMB_TemperatureUnits.SelectedItem = CMB_TemperatureUnits.RENVEVIAList(0)
+         CMB_TemperatureUnits.SelectedItem = CMB_TemperatureUnits.AFTList(Idx)
+      ElseIf CMB_TemperatureUnits.AFTList.Count > 0 Then
+         CMB_TemperatureUnits.SelectedItem = CMB_TemperatureUnits.AFTList(0)
       End If
       UF = Nothing
    End Sub

@@ -16,14 +16,14 @@ Partial Public Class StartupControl
     ''' </summary>
     Private Sub UpdateFormForLanguage()
         With LanguageObj
-            PNL_OpenModelBanner.Caption = ToUpperRENVEVIA(.GetLangString(LangGroupEnum.langgroupSTARTUP_CONTROL, "Open A Model", "", "", "", ""))
+            PNL_OpenModelBanner.Caption = ToUpperAFT(.GetLangString(LangGroupEnum.langgroupSTARTUP_CONTROL, "Open A Model", "", "", "", ""))
             LBL_MyFilesHeader.Text = "  " & .GetLangString(LangGroupEnum.langgroupSTARTUP_CONTROL, "My Files", "", "", "", "")
             LBL_OtherFilesHeader.Text = "  " & .GetLangString(LangGroupEnum.langgroupSTARTUP_CONTROL, "Other Files", "", "", "", "")
             BTN_BrowseToFile.Text = .GetLangString(LangGroupEnum.langgroupSTARTUP_CONTROL, "Browse to a File", "", "", "", "") & "..."
             BTN_ShowExamples.Text = .GetLangString(LangGroupEnum.langgroupSTARTUP_CONTROL, "Browse to Examples", "", "", "", "") & "..."
 
 
-            PNL_FastTrackBanner.Caption = ToUpperRENVEVIA(.GetLangString(LangGroupEnum.langgroupSTARTUP_CONTROL, "Fast Track Modeling", "", "", "", ""))
+            PNL_FastTrackBanner.Caption = ToUpperAFT(.GetLangString(LangGroupEnum.langgroupSTARTUP_CONTROL, "Fast Track Modeling", "", "", "", ""))
             LBL_ModulesHeader.Text = "  " & .GetLangString(LangGroupEnum.langgroupSTARTUP_CONTROL, "Set Active Modules (license needed)", "", "", "", "")
             CHK_XTS.Text = .GetLangString(LangGroupEnum.langgroupSTARTUP_CONTROL, "XTS (Time Simulation)", "", "", "", "")
             CHK_GSC.Text = .GetLangString(LangGroupEnum.langgroupSTARTUP_CONTROL, "GSC (Goal Seek & Control)", "", "", "", "")
@@ -64,7 +64,7 @@ Partial Public Class StartupControl
             BTN_BuildModel.Text = .GetLangString(LangGroupEnum.langgroupSTARTUP_CONTROL, "Start Building Model", "", "", "", "")
 
 
-            PNL_GettingStartedBanner.Caption = ToUpperRENVEVIA(.GetLangString(LangGroupEnum.langgroupSTARTUP_CONTROL, "Getting Started", "", "", "", ""))
+            PNL_GettingStartedBanner.Caption = ToUpperAFT(.GetLangString(LangGroupEnum.langgroupSTARTUP_CONTROL, "Getting Started", "", "", "", ""))
             LBL_UserSetupHeader.Text = "  " & .GetLangString(LangGroupEnum.langgroupSTARTUP_CONTROL, "User Setup", "", "", "", "")
             LLBL_LatestRelease.Text = .GetLangString(LangGroupEnum.langgroupSTARTUP_CONTROL, "Check for Latest Release", "", "", "", "")
             LBL_CurrentlyUsing.Text = .GetLangString(LangGroupEnum.langgroupSTARTUP_CONTROL, "You are Currently Using", "", "", "", "") & ":"
@@ -97,7 +97,7 @@ Partial Public Class StartupControl
         With CMB_RecentFluids
             .BindStart()
             For Index = 1 To NumRecentFluids
-                .RENVEVIAListAdd(AddFluidComma(RecentFluidList(Index).Name, True), Index)
+                .AFTListAdd(AddFluidComma(RecentFluidList(Index).Name, True), Index)
             Next
             .BindEnd()
         End With
@@ -180,7 +180,7 @@ Partial Public Class StartupControl
         If CInteger(LLBL_File1.Tag, False) > 0 Then
             FileToOpen = LastFile(CInt(LLBL_File1.Tag))     'tag property of link label holds which item of lastfiles
         Else
-            MsgBox("That file no longer exists.", MsgBoxStyle.Critical, RENVEVIAAppName)
+            MsgBox("That file no longer exists.", MsgBoxStyle.Critical, AFTAppName)
             Exit Sub
         End If
         Me.DialogResult = DialogResult.OK
@@ -193,7 +193,7 @@ Partial Public Class StartupControl
         If CInteger(LLBL_File2.Tag, False) > 0 Then
             FileToOpen = LastFile(CInt(LLBL_File2.Tag))     'tag property of link label holds which item of lastfiles
         Else
-            MsgBox("That file no longer exists.", MsgBoxStyle.Critical, RENVEVIAAppName)
+            MsgBox("That file no longer exists.", MsgBoxStyle.Critical, AFTAppName)
             Exit Sub
         End If
         Me.DialogResult = DialogResult.OK
@@ -205,7 +205,7 @@ Partial Public Class StartupControl
         If CInteger(LLBL_File3.Tag, False) > 0 Then
             FileToOpen = LastFile(CInt(LLBL_File3.Tag))     'tag property of link label holds which item of lastfiles
         Else
-            MsgBox("That file no longer exists.", MsgBoxStyle.Critical, RENVEVIAAppName)
+            MsgBox("That file no longer exists.", MsgBoxStyle.Critical, AFTAppName)
             Exit Sub
         End If
         Me.DialogResult = DialogResult.OK
@@ -217,7 +217,7 @@ Partial Public Class StartupControl
         If CInteger(LLBL_File4.Tag, False) > 0 Then
             FileToOpen = LastFile(CInt(LLBL_File4.Tag))     'tag property of link label holds which item of lastfiles
         Else
-            MsgBox("That file no longer exists.", MsgBoxStyle.Critical, RENVEVIAAppName)
+            MsgBox("That file no longer exists.", MsgBoxStyle.Critical, AFTAppName)
             Exit Sub
         End If
         Me.DialogResult = DialogResult.OK
@@ -230,7 +230,7 @@ Partial Public Class StartupControl
         If CInteger(LLBL_File5.Tag, False) > 0 Then
             FileToOpen = LastFile(CInt(LLBL_File5.Tag))     'tag property of link label holds which item of lastfiles
         Else
-            MsgBox("That file no longer exists.", MsgBoxStyle.Critical, RENVEVIAAppName)
+            MsgBox("That file no longer exists.", MsgBoxStyle.Critical, AFTAppName)
             Exit Sub
         End If
         FormExitType = FormExitOptions.startupOpenModel

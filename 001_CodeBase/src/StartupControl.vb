@@ -5,7 +5,7 @@ Partial Public Class StartupControl
     'Required by the Windows Form Designer
     Private components As System.ComponentModel.IContainer
 
-    Friend WithEvents PNL_Actions As CodeBase.RENVEVIAPanel
+    Friend WithEvents PNL_Actions As CodeBase.AFTPanel
     Friend WithEvents LBL_QSVideo As System.Windows.Forms.Label
     Friend WithEvents LBL_QuickStartGuide As System.Windows.Forms.Label
     Friend WithEvents LBL_OpenHelpFile As System.Windows.Forms.Label

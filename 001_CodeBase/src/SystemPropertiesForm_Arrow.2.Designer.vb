@@ -11,7 +11,7 @@ Partial Class SystemPropertiesForm_Arrow
         Me.SSTab_FluidData = New C1.Win.C1Command.C1DockingTabPage
         Me._FRM_TabFolder_0 = New System.Windows.Forms.Panel
         Me.TXT_Z = New System.Windows.Forms.TextBox
-        Me.CMB_EquationOfState = New CodeBase.RENVEVIAComboBox
+        Me.CMB_EquationOfState = New CodeBase.AFTComboBox
         Me.FRM_Accuracy = New System.Windows.Forms.GroupBox
         Me.FRM_SonicAccuracy = New System.Windows.Forms.GroupBox
         Me.OPT_SonicAccuracy_High = New System.Windows.Forms.RadioButton
@@ -38,7 +38,7 @@ Partial Class SystemPropertiesForm_Arrow
         Me.BTN_Add = New System.Windows.Forms.Button
         Me.LVW_AvailableFluids = New System.Windows.Forms.ListView
         Me.LBL_Looking = New System.Windows.Forms.Label
-        Me.CMB_EnthalpyModel = New CodeBase.RENVEVIAComboBox
+        Me.CMB_EnthalpyModel = New CodeBase.AFTComboBox
         Me.BTN_AddToDatabase = New System.Windows.Forms.Button
         Me.BTN_Remove = New System.Windows.Forms.Button
         Me.BTN_EditMixture = New System.Windows.Forms.Button
@@ -61,11 +61,11 @@ Partial Class SystemPropertiesForm_Arrow
         Me.LBL_Gravity = New System.Windows.Forms.Label
         Me.LBL_AccelerationComment = New System.Windows.Forms.Label
         Me.TXT_AtmosphericPressure = New System.Windows.Forms.TextBox
-        Me.CMB_AtmosphericPressureUnits = New CodeBase.RENVEVIAComboBox
+        Me.CMB_AtmosphericPressureUnits = New CodeBase.AFTComboBox
         Me.FRM_StandardConditions = New System.Windows.Forms.GroupBox
-        Me.CMB_STPTemperatureUnits = New CodeBase.RENVEVIAComboBox
+        Me.CMB_STPTemperatureUnits = New CodeBase.AFTComboBox
         Me.TXT_STPTemperature = New System.Windows.Forms.TextBox
-        Me.CMB_STPPressureUnits = New CodeBase.RENVEVIAComboBox
+        Me.CMB_STPPressureUnits = New CodeBase.AFTComboBox
         Me.TXT_STPPressure = New System.Windows.Forms.TextBox
         Me.LBL_Temperature = New System.Windows.Forms.Label
         Me.LBL_Pressure = New System.Windows.Forms.Label

@@ -45,7 +45,7 @@ Partial Friend Class SystemPropertiesForm_Arrow
 	''' Assigning a new instance to the field moves those handlers to the new control.
 	''' </summary>
 	Public WithEvents TXT_Z As System.Windows.Forms.TextBox
-    Public WithEvents CMB_EquationOfState As RENVEVIAComboBox
+    Public WithEvents CMB_EquationOfState As AFTComboBox
     Public WithEvents OPT_SonicAccuracy_High As System.Windows.Forms.RadioButton
     Public WithEvents OPT_SonicAccuracy_Standard As System.Windows.Forms.RadioButton
     Public WithEvents FRM_SonicAccuracy As System.Windows.Forms.GroupBox
@@ -72,7 +72,7 @@ Partial Friend Class SystemPropertiesForm_Arrow
     Public WithEvents LVW_AvailableFluids As System.Windows.Forms.ListView
     Public WithEvents LBL_Looking As System.Windows.Forms.Label
     Public WithEvents FRM_DatabaseOptions As System.Windows.Forms.GroupBox
-    Public WithEvents CMB_EnthalpyModel As RENVEVIAComboBox
+    Public WithEvents CMB_EnthalpyModel As AFTComboBox
     Friend WithEvents cmData As System.Windows.Forms.ContextMenuStrip
     Friend WithEvents mFluidData As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mSystemData As System.Windows.Forms.ToolStripMenuItem

@@ -1,7 +1,7 @@
 Partial Class TankForm
     Inherits System.Windows.Forms.Form
 
-    Public WithEvents CMB_EventOperator_SecondEvent As RENVEVIAComboBox
+    Public WithEvents CMB_EventOperator_SecondEvent As AFTComboBox
     Public WithEvents LBL_EventParameter_SecondEvent As Label
     Public WithEvents LBL_EventValue_SecondEvent As Label
     Public WithEvents LBL_EventFirstObject_SecondEvent As Label
@@ -14,7 +14,7 @@ Partial Class TankForm
     Public WithEvents OPT_ApplyTransient_Ignore As System.Windows.Forms.RadioButton
     Public WithEvents OPT_ApplyTransient_None As System.Windows.Forms.RadioButton
     Public WithEvents FRM_ApplyTransient As System.Windows.Forms.GroupBox
-    Public WithEvents CMB_TransientModel As RENVEVIAComboBox
+    Public WithEvents CMB_TransientModel As AFTComboBox
     Public WithEvents LBL_TransientType As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_3 As System.Windows.Forms.Panel
     Public WithEvents TAB_Transient As C1.Win.C1Command.C1DockingTabPage
@@ -25,7 +25,7 @@ Partial Class TankForm
     Public WithEvents Label12 As System.Windows.Forms.Label
     Public WithEvents FRM_Design As System.Windows.Forms.GroupBox
     Public WithEvents BTN_ChangeIcon As System.Windows.Forms.Button
-    Public WithEvents CMB_IconSize As RENVEVIAComboBox
+    Public WithEvents CMB_IconSize As AFTComboBox
     Public WithEvents CHK_DefaultIconSize As System.Windows.Forms.CheckBox
     Public WithEvents IMG_Icon As System.Windows.Forms.PictureBox
     Public WithEvents LBL_IconSize As System.Windows.Forms.Label
@@ -37,7 +37,7 @@ Partial Class TankForm
     Public WithEvents OPT_IncludeCost_DoNotInclude As System.Windows.Forms.RadioButton
     Public WithEvents FRM_Sizing As System.Windows.Forms.GroupBox
     Public WithEvents BTN_SetJctCost As System.Windows.Forms.Button
-    Public WithEvents LST_CostsInfo As RENVEVIAListBox
+    Public WithEvents LST_CostsInfo As AFTListBox
     Public WithEvents LBL_CostDBDesc As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_5 As System.Windows.Forms.Panel
     Public WithEvents TAB_Sizing As C1.Win.C1Command.C1DockingTabPage
@@ -45,12 +45,12 @@ Partial Class TankForm
     Public WithEvents BTN_ClearText As System.Windows.Forms.Button
     Public WithEvents _FRM_TabFolder_6 As System.Windows.Forms.Panel
     Public WithEvents TAB_Notes As C1.Win.C1Command.C1DockingTabPage
-    Public WithEvents LST_Undefined As RENVEVIAListBox
+    Public WithEvents LST_Undefined As AFTListBox
     Public WithEvents LBL_Undefined As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_7 As System.Windows.Forms.Panel
     Public WithEvents TAB_Status As C1.Win.C1Command.C1DockingTabPage
     Public WithEvents TAB_Specs As C1.Win.C1Command.C1DockingTab
-    Public WithEvents CMB_ElevationUnits As RENVEVIAComboBox
+    Public WithEvents CMB_ElevationUnits As AFTComboBox
     Public WithEvents TXT_Elevation As System.Windows.Forms.TextBox
     Public WithEvents FRM_Elevation As System.Windows.Forms.GroupBox
     Public WithEvents LBL_ZeroDepthMessage As System.Windows.Forms.Label

@@ -41,12 +41,12 @@ Partial Friend Class TankForm
             cLBL_EventSecondObject_FirstEvent = LBL_EventSecondObject_FirstEvent
         End Get
     End Property
-    Public ReadOnly Property cCMB_EventParameter_FirstEvent() As RENVEVIAComboBox Implements JUNCTION.iCommonJunctionTransientform.cCMB_EventParameter_FirstEvent
+    Public ReadOnly Property cCMB_EventParameter_FirstEvent() As AFTComboBox Implements JUNCTION.iCommonJunctionTransientform.cCMB_EventParameter_FirstEvent
         Get
             cCMB_EventParameter_FirstEvent = CMB_EventParameter_FirstEvent
         End Get
     End Property
-    Public ReadOnly Property cCMB_EventOperator_FirstEvent() As RENVEVIAComboBox Implements JUNCTION.iCommonJunctionTransientform.cCMB_EventOperator_FirstEvent
+    Public ReadOnly Property cCMB_EventOperator_FirstEvent() As AFTComboBox Implements JUNCTION.iCommonJunctionTransientform.cCMB_EventOperator_FirstEvent
         Get
             cCMB_EventOperator_FirstEvent = CMB_EventOperator_FirstEvent
         End Get
@@ -56,27 +56,27 @@ Partial Friend Class TankForm
             cTXT_EventValue_FirstEvent = TXT_EventValue_FirstEvent
         End Get
     End Property
-    Public ReadOnly Property cCMB_EventValueUnits_FirstEvent() As RENVEVIAComboBox Implements JUNCTION.iCommonJunctionTransientform.cCMB_EventValueUnits_FirstEvent
+    Public ReadOnly Property cCMB_EventValueUnits_FirstEvent() As AFTComboBox Implements JUNCTION.iCommonJunctionTransientform.cCMB_EventValueUnits_FirstEvent
         Get
             cCMB_EventValueUnits_FirstEvent = CMB_EventValueUnits_FirstEvent
         End Get
     End Property
-    Public ReadOnly Property cCMB_EventFirstObject_FirstEvent() As RENVEVIAComboBox Implements JUNCTION.iCommonJunctionTransientform.cCMB_EventFirstObject_FirstEvent
+    Public ReadOnly Property cCMB_EventFirstObject_FirstEvent() As AFTComboBox Implements JUNCTION.iCommonJunctionTransientform.cCMB_EventFirstObject_FirstEvent
         Get
             cCMB_EventFirstObject_FirstEvent = CMB_EventFirstObject_FirstEvent
         End Get
     End Property
-    Public ReadOnly Property cCMB_EventFirstLocation_FirstEvent() As RENVEVIAComboBox Implements JUNCTION.iCommonJunctionTransientform.cCMB_EventFirstLocation_FirstEvent
+    Public ReadOnly Property cCMB_EventFirstLocation_FirstEvent() As AFTComboBox Implements JUNCTION.iCommonJunctionTransientform.cCMB_EventFirstLocation_FirstEvent
         Get
             cCMB_EventFirstLocation_FirstEvent = CMB_EventFirstLocation_FirstEvent
         End Get
     End Property
-    Public ReadOnly Property cCMB_EventSecondObject_FirstEvent() As RENVEVIAComboBox Implements JUNCTION.iCommonJunctionTransientform.cCMB_EventSecondObject_FirstEvent
+    Public ReadOnly Property cCMB_EventSecondObject_FirstEvent() As AFTComboBox Implements JUNCTION.iCommonJunctionTransientform.cCMB_EventSecondObject_FirstEvent
         Get
             cCMB_EventSecondObject_FirstEvent = CMB_EventSecondObject_FirstEvent
         End Get
     End Property
-    Public ReadOnly Property cCMB_EventSecondLocation_FirstEvent() As RENVEVIAComboBox Implements JUNCTION.iCommonJunctionTransientform.cCMB_EventSecondLocation_FirstEvent
+    Public ReadOnly Property cCMB_EventSecondLocation_FirstEvent() As AFTComboBox Implements JUNCTION.iCommonJunctionTransientform.cCMB_EventSecondLocation_FirstEvent
         Get
             cCMB_EventSecondLocation_FirstEvent = CMB_EventSecondLocation_FirstEvent
         End Get
@@ -116,12 +116,12 @@ Partial Friend Class TankForm
             cLBL_EventSecondObject_SecondEvent = LBL_EventSecondObject_SecondEvent
         End Get
     End Property
-    Public ReadOnly Property cCMB_EventParameter_SecondEvent() As RENVEVIAComboBox Implements JUNCTION.iCommonJunctionTransientform.cCMB_EventParameter_SecondEvent
+    Public ReadOnly Property cCMB_EventParameter_SecondEvent() As AFTComboBox Implements JUNCTION.iCommonJunctionTransientform.cCMB_EventParameter_SecondEvent
         Get
             cCMB_EventParameter_SecondEvent = CMB_EventParameter_SecondEvent
         End Get
     End Property
-    Public ReadOnly Property cCMB_EventOperator_SecondEvent() As RENVEVIAComboBox Implements JUNCTION.iCommonJunctionTransientform.cCMB_EventOperator_SecondEvent
+    Public ReadOnly Property cCMB_EventOperator_SecondEvent() As AFTComboBox Implements JUNCTION.iCommonJunctionTransientform.cCMB_EventOperator_SecondEvent
         Get
             cCMB_EventOperator_SecondEvent = CMB_EventOperator_SecondEvent
         End Get
@@ -131,27 +131,27 @@ Partial Friend Class TankForm
             cTXT_EventValue_SecondEvent = TXT_EventValue_SecondEvent
         End Get
     End Property
-    Public ReadOnly Property cCMB_EventValueUnits_SecondEvent() As RENVEVIAComboBox Implements JUNCTION.iCommonJunctionTransientform.cCMB_EventValueUnits_SecondEvent
+    Public ReadOnly Property cCMB_EventValueUnits_SecondEvent() As AFTComboBox Implements JUNCTION.iCommonJunctionTransientform.cCMB_EventValueUnits_SecondEvent
         Get
             cCMB_EventValueUnits_SecondEvent = CMB_EventValueUnits_SecondEvent
         End Get
     End Property
-    Public ReadOnly Property cCMB_EventFirstObject_SecondEvent() As RENVEVIAComboBox Implements JUNCTION.iCommonJunctionTransientform.cCMB_EventFirstObject_SecondEvent
+    Public ReadOnly Property cCMB_EventFirstObject_SecondEvent() As AFTComboBox Implements JUNCTION.iCommonJunctionTransientform.cCMB_EventFirstObject_SecondEvent
         Get
             cCMB_EventFirstObject_SecondEvent = CMB_EventFirstObject_SecondEvent
         End Get
     End Property
-    Public ReadOnly Property cCMB_EventFirstLocation_SecondEvent() As RENVEVIAComboBox Implements JUNCTION.iCommonJunctionTransientform.cCMB_EventFirstLocation_SecondEvent
+    Public ReadOnly Property cCMB_EventFirstLocation_SecondEvent() As AFTComboBox Implements JUNCTION.iCommonJunctionTransientform.cCMB_EventFirstLocation_SecondEvent
         Get
             cCMB_EventFirstLocation_SecondEvent = CMB_EventFirstLocation_SecondEvent
         End Get
     End Property
-    Public ReadOnly Property cCMB_EventSecondObject_SecondEvent() As RENVEVIAComboBox Implements JUNCTION.iCommonJunctionTransientform.cCMB_EventSecondObject_SecondEvent
+    Public ReadOnly Property cCMB_EventSecondObject_SecondEvent() As AFTComboBox Implements JUNCTION.iCommonJunctionTransientform.cCMB_EventSecondObject_SecondEvent
         Get
             cCMB_EventSecondObject_SecondEvent = CMB_EventSecondObject_SecondEvent
         End Get
     End Property
-    Public ReadOnly Property cCMB_EventSecondLocation_SecondEvent() As RENVEVIAComboBox Implements JUNCTION.iCommonJunctionTransientform.cCMB_EventSecondLocation_SecondEvent
+    Public ReadOnly Property cCMB_EventSecondLocation_SecondEvent() As AFTComboBox Implements JUNCTION.iCommonJunctionTransientform.cCMB_EventSecondLocation_SecondEvent
         Get
             cCMB_EventSecondLocation_SecondEvent = CMB_EventSecondLocation_SecondEvent
         End Get
@@ -577,7 +577,7 @@ Partial Friend Class TankForm
         ' An index of 0 or less means the name was not found in the custom list.
         If CustomIndex <= 0 Then
             ItemName = "Could not find specified custom junction type in user database."
-            MsgBox(ItemName, MsgBoxStyle.Information, RENVEVIAAppName)
+            MsgBox(ItemName, MsgBoxStyle.Information, AFTAppName)
             LoadFlag = False
             Exit Sub
         End If
@@ -606,11 +606,11 @@ Partial Friend Class TankForm
         ' The parent entry is recognised only when it is at list position 0; it is copied with a
         ' tag of 0.
         CopyParentData = (TestString = "Parent Junction Data")
-        If CopyParentData And (CMB_SameAs.RENVEVIAListGetIndex(CMB_SameAs.SelectedItem.value) = 0) Then
-            OtherJctIndex = CMB_SameAs.RENVEVIAListSelectedValue
+        If CopyParentData And (CMB_SameAs.AFTListGetIndex(CMB_SameAs.SelectedItem.value) = 0) Then
+            OtherJctIndex = CMB_SameAs.AFTListSelectedValue
             Call CopyOtherJct(OtherJctIndex, 0, True)
         Else
-            OtherJctIndex = CMB_SameAs.RENVEVIAListSelectedValue
+            OtherJctIndex = CMB_SameAs.AFTListSelectedValue
             OtherJctTag = JctObj(OtherJctIndex).Number
             ' Choosing the junction being edited does nothing and leaves the selection as it is.
             If OtherJctIndex = CurrentJctIndex Then Exit Sub
@@ -709,10 +709,10 @@ Partial Friend Class TankForm
 
         ' This only warns: the form still closes, and the transient grid is saved according to the
         ' message rather than kept.
-        If (OPT_ReservoirModel_FiniteClosed.Checked And Len(TXT_MaxPressure.Text) = 0 And CMB_TransientModel.RENVEVIAListSelectedValue = 3) And GridHasData(GRD_TransientData_FirstTransient, 1, 1, 2, True) Then
+        If (OPT_ReservoirModel_FiniteClosed.Checked And Len(TXT_MaxPressure.Text) = 0 And CMB_TransientModel.AFTListSelectedValue = 3) And GridHasData(GRD_TransientData_FirstTransient, 1, 1, 2, True) Then
             'You have entered transient data and haven't specified a relief pressure
             ItemName = "Transient relief pressure data is entered but no Limit Maximum Pressure was entered. Transient data will not be saved."
-            MsgBox(ItemName, vbInformation, RENVEVIAAppName)
+            MsgBox(ItemName, vbInformation, AFTAppName)
         End If
 
 

@@ -225,12 +225,12 @@ Partial Friend Class TankForm
 			' size.
 			With cCMB_IconSize
 				.BindStart()
-				.RENVEVIAListAdd("200%", 4)
-				.RENVEVIAListAdd("150%", 5)
-				.RENVEVIAListAdd("100%", 0)
-				.RENVEVIAListAdd("75%", 1)
-				.RENVEVIAListAdd("50%", 2)
-				.RENVEVIAListAdd("25%", 3)
+				.AFTListAdd("200%", 4)
+				.AFTListAdd("150%", 5)
+				.AFTListAdd("100%", 0)
+				.AFTListAdd("75%", 1)
+				.AFTListAdd("50%", 2)
+				.AFTListAdd("25%", 3)
 				.BindEnd()
 			End With
 
@@ -240,7 +240,7 @@ Partial Friend Class TankForm
 				CHK_DefaultIconSize.Checked = False
 				LBL_IconSize.Enabled = True
 				CMB_IconSize.Enabled = True
-				CMB_IconSize.SelectedIndex = CMB_IconSize.RENVEVIAListGetIndex(CInt(.ImageSize))
+				CMB_IconSize.SelectedIndex = CMB_IconSize.AFTListGetIndex(CInt(.ImageSize))
 
 			End If
 
@@ -257,8 +257,8 @@ Partial Friend Class TankForm
 		'Load up the transient information
 		If XTSEnabled = True Then
 			' A stored transient model that is not in the list falls back to the first entry.
-			If CMB_TransientModel.RENVEVIAList.Count Then
-				PipeIndex = CMB_TransientModel.RENVEVIAListGetIndex(FormJctObj.JTank.TransientModel)
+			If CMB_TransientModel.AFTList.Count Then
+				PipeIndex = CMB_TransientModel.AFTListGetIndex(FormJctObj.JTank.TransientModel)
 				If PipeIndex < 0 Then
 					CMB_TransientModel.SelectedIndex = 0
 				Else
@@ -364,20 +364,20 @@ Partial Friend Class TankForm
                                 ' combos keep their defaults. Each stored value is applied only if
                                 ' it is found in its combo.
                                 If .EventParameter(ColNum) >= 0 Then
-                                    PipeIndex = CMB_EventParameter_FirstEvent.RENVEVIAListGetIndex(.EventParameter(ColNum))
+                                    PipeIndex = CMB_EventParameter_FirstEvent.AFTListGetIndex(.EventParameter(ColNum))
                                     If PipeIndex >= 0 Then CMB_EventParameter_FirstEvent.SelectedIndex = PipeIndex
-                                    PipeIndex = CMB_EventOperator_FirstEvent.RENVEVIAListGetIndex(.EventOperator(ColNum))
+                                    PipeIndex = CMB_EventOperator_FirstEvent.AFTListGetIndex(.EventOperator(ColNum))
                                     If PipeIndex >= 0 Then CMB_EventOperator_FirstEvent.SelectedIndex = PipeIndex
                                     If Change_ComboBox_ListIndex(CMB_EventValueUnits_FirstEvent, .EventValueUnits(ColNum), False, False, False) Then
                                         TXT_EventValue_FirstEvent.Text = ToSTR(.EventValue(ColNum))
                                     End If
-                                    PipeIndex = CMB_EventFirstLocation_FirstEvent.RENVEVIAListGetIndex(.EventFirstLocation(ColNum))
+                                    PipeIndex = CMB_EventFirstLocation_FirstEvent.AFTListGetIndex(.EventFirstLocation(ColNum))
                                     If PipeIndex >= 0 Then CMB_EventFirstLocation_FirstEvent.SelectedIndex = PipeIndex
-                                    PipeIndex = CMB_EventFirstObject_FirstEvent.RENVEVIAListGetIndex(.EventFirstObject(ColNum))
+                                    PipeIndex = CMB_EventFirstObject_FirstEvent.AFTListGetIndex(.EventFirstObject(ColNum))
                                     If PipeIndex >= 0 Then CMB_EventFirstObject_FirstEvent.SelectedIndex = PipeIndex
-                                    PipeIndex = CMB_EventSecondLocation_FirstEvent.RENVEVIAListGetIndex(.EventSecondLocation(ColNum))
+                                    PipeIndex = CMB_EventSecondLocation_FirstEvent.AFTListGetIndex(.EventSecondLocation(ColNum))
                                     If PipeIndex >= 0 Then CMB_EventSecondLocation_FirstEvent.SelectedIndex = PipeIndex
-                                    PipeIndex = CMB_EventSecondObject_FirstEvent.RENVEVIAListGetIndex(.EventSecondObject(ColNum))
+                                    PipeIndex = CMB_EventSecondObject_FirstEvent.AFTListGetIndex(.EventSecondObject(ColNum))
                                     If PipeIndex >= 0 Then CMB_EventSecondObject_FirstEvent.SelectedIndex = PipeIndex
                                 End If
                             End If
@@ -386,20 +386,20 @@ Partial Friend Class TankForm
                                 LoadEventsinCombo(CMB_EventParameter_SecondEvent)
 
                                 If .EventParameter(ColNum) >= 0 Then
-                                    PipeIndex = CMB_EventParameter_SecondEvent.RENVEVIAListGetIndex(.EventParameter(ColNum))
+                                    PipeIndex = CMB_EventParameter_SecondEvent.AFTListGetIndex(.EventParameter(ColNum))
                                     If PipeIndex >= 0 Then CMB_EventParameter_SecondEvent.SelectedIndex = PipeIndex
-                                    PipeIndex = CMB_EventOperator_SecondEvent.RENVEVIAListGetIndex(.EventOperator(ColNum))
+                                    PipeIndex = CMB_EventOperator_SecondEvent.AFTListGetIndex(.EventOperator(ColNum))
                                     If PipeIndex >= 0 Then CMB_EventOperator_SecondEvent.SelectedIndex = PipeIndex
                                     If Change_ComboBox_ListIndex(CMB_EventValueUnits_SecondEvent, .EventValueUnits(ColNum), False, False, False) Then
                                         TXT_EventValue_SecondEvent.Text = ToSTR(.EventValue(ColNum))
                                     End If
-                                    PipeIndex = CMB_EventFirstLocation_SecondEvent.RENVEVIAListGetIndex(.EventFirstLocation(ColNum))
+                                    PipeIndex = CMB_EventFirstLocation_SecondEvent.AFTListGetIndex(.EventFirstLocation(ColNum))
                                     If PipeIndex >= 0 Then CMB_EventFirstLocation_SecondEvent.SelectedIndex = PipeIndex
-                                    PipeIndex = CMB_EventFirstObject_SecondEvent.RENVEVIAListGetIndex(.EventFirstObject(ColNum))
+                                    PipeIndex = CMB_EventFirstObject_SecondEvent.AFTListGetIndex(.EventFirstObject(ColNum))
                                     If PipeIndex >= 0 Then CMB_EventFirstObject_SecondEvent.SelectedIndex = PipeIndex
-                                    PipeIndex = CMB_EventSecondLocation_SecondEvent.RENVEVIAListGetIndex(.EventSecondLocation(ColNum))
+                                    PipeIndex = CMB_EventSecondLocation_SecondEvent.AFTListGetIndex(.EventSecondLocation(ColNum))
                                     If PipeIndex >= 0 Then CMB_EventSecondLocation_SecondEvent.SelectedIndex = PipeIndex
-                                    PipeIndex = CMB_EventSecondObject_SecondEvent.RENVEVIAListGetIndex(.EventSecondObject(ColNum))
+                                    PipeIndex = CMB_EventSecondObject_SecondEvent.AFTListGetIndex(.EventSecondObject(ColNum))
                                     If PipeIndex >= 0 Then CMB_EventSecondObject_SecondEvent.SelectedIndex = PipeIndex
                                 End If
                             End If
@@ -529,7 +529,7 @@ Partial Friend Class TankForm
 		' pick it.
 		ScenarioIndex = ScenarioMgr.FindParentArrayIndex(1, JctObj(CurrentJctIndex).Number)
 		If ScenarioIndex > 0 Then
-			CMB_SameAs.RENVEVIAListInsert(0, "Parent Junction Data", ScenarioIndex)
+			CMB_SameAs.AFTListInsert(0, "Parent Junction Data", ScenarioIndex)
 			'UPGRADE_WARNING: Couldn't resolve default property of object CMB_SameAs.ListIndex. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
 			CMB_SameAs.SelectedIndex = -1
 		End If
@@ -586,7 +586,7 @@ Partial Friend Class TankForm
 	''UPGRADE_WARNING: Event LST_Undefined.SelectedIndexChanged may fire when form is initialized. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="88B12AE1-6DE0-48A0-86F1-60C0686C026A"'
 	Private Sub LST_Undefined_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles LST_Undefined.SelectedIndexChanged
 		' The list is display only, so any selection is cleared as soon as it is made.
-		If LST_Undefined.RENVEVIAList.Count > 0 Then LST_Undefined.SelectedIndex = -1
+		If LST_Undefined.AFTList.Count > 0 Then LST_Undefined.SelectedIndex = -1
 
 	End Sub
 
@@ -604,7 +604,7 @@ Partial Friend Class TankForm
 		If R_D > 0.5 Then
 			TempString = "r/D ratios above 0.5 are not physically possible."
 			TempString = TempString & " Please select an r/D ratio between 0 and 0.5."
-			MsgBox((TempString), MsgBoxStyle.Exclamation, RENVEVIAAppName)
+			MsgBox((TempString), MsgBoxStyle.Exclamation, AFTAppName)
 		End If
 
 		' Zero returns 0.5, the same value the first segment starts from, so the table has no jump

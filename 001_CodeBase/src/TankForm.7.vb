@@ -122,7 +122,7 @@ Partial Friend Class TankForm
             End If
         End If
 
-        TabStopWidth = SetTabStopsInRENVEVIAListBox(LST_CostsInfo, {50})
+        TabStopWidth = SetTabStopsInAFTListBox(LST_CostsInfo, {50})
 
         If ComplexityLevel >= 100 Then
             TAB_DesignAlerts.TabVisible = False
@@ -153,7 +153,7 @@ Partial Friend Class TankForm
         MyTank = FormJctObj.JTank
 
         'If the junction is set for settings==0 and the grid is filled delete the data
-        If OPT_ReservoirModel_FiniteClosed.Checked And Len(TXT_MaxPressure.Text) = 0 And CMB_TransientModel.RENVEVIAListSelectedValue = 3 And GridHasData(GRD_TransientData_FirstTransient, 1, 2, -1, False) Then
+        If OPT_ReservoirModel_FiniteClosed.Checked And Len(TXT_MaxPressure.Text) = 0 And CMB_TransientModel.AFTListSelectedValue = 3 And GridHasData(GRD_TransientData_FirstTransient, 1, 2, -1, False) Then
             Call MyTank.ClearAllTransientData(0, False)
             Call MyTank.ClearAllTransientData(1, False)
             MyTank.TransientModel = 0
@@ -205,8 +205,8 @@ Partial Friend Class TankForm
             Select Case Idx
                 Case 0
                     If MyTank.AbsoluteTime >= 1 Then
-                        MyTank.EventParameter(Idx) = CMB_EventParameter_FirstEvent.RENVEVIAListSelectedValue
-                        MyTank.EventOperator(Idx) = CMB_EventOperator_FirstEvent.RENVEVIAListSelectedValue()
+                        MyTank.EventParameter(Idx) = CMB_EventParameter_FirstEvent.AFTListSelectedValue
+                        MyTank.EventOperator(Idx) = CMB_EventOperator_FirstEvent.AFTListSelectedValue()
                         ' A blank trigger value is stored as 0 with units "None".
                         If Len(TXT_EventValue_FirstEvent.Text) > 0 Then
                             MyTank.EventValue(Idx) = CSingle(TXT_EventValue_FirstEvent.Text, False, False)
@@ -217,15 +217,15 @@ Partial Friend Class TankForm
                         End If
                         ' A combo with no selection leaves the stored location or object
                         ' unchanged.
-                        If CMB_EventFirstLocation_FirstEvent.SelectedIndex >= 0 Then MyTank.EventFirstLocation(Idx) = CMB_EventFirstLocation_FirstEvent.RENVEVIAListSelectedValue
-                        If CMB_EventFirstObject_FirstEvent.SelectedIndex >= 0 Then MyTank.EventFirstObject(Idx) = CMB_EventFirstObject_FirstEvent.RENVEVIAListSelectedValue
-                        If CMB_EventSecondLocation_FirstEvent.SelectedIndex >= 0 Then MyTank.EventSecondLocation(Idx) = CMB_EventSecondLocation_FirstEvent.RENVEVIAListSelectedValue
-                        If CMB_EventSecondObject_FirstEvent.SelectedIndex >= 0 Then MyTank.EventSecondObject(Idx) = CMB_EventSecondObject_FirstEvent.RENVEVIAListSelectedValue
+                        If CMB_EventFirstLocation_FirstEvent.SelectedIndex >= 0 Then MyTank.EventFirstLocation(Idx) = CMB_EventFirstLocation_FirstEvent.AFTListSelectedValue
+                        If CMB_EventFirstObject_FirstEvent.SelectedIndex >= 0 Then MyTank.EventFirstObject(Idx) = CMB_EventFirstObject_FirstEvent.AFTListSelectedValue
+                        If CMB_EventSecondLocation_FirstEvent.SelectedIndex >= 0 Then MyTank.EventSecondLocation(Idx) = CMB_EventSecondLocation_FirstEvent.AFTListSelectedValue
+                        If CMB_EventSecondObject_FirstEvent.SelectedIndex >= 0 Then MyTank.EventSecondObject(Idx) = CMB_EventSecondObject_FirstEvent.AFTListSelectedValue
                     End If
                 Case 1
                     If MyTank.AbsoluteTime >= 2 Then
-                        MyTank.EventParameter(Idx) = CMB_EventParameter_SecondEvent.RENVEVIAListSelectedValue
-                        MyTank.EventOperator(Idx) = CMB_EventOperator_SecondEvent.RENVEVIAListSelectedValue()
+                        MyTank.EventParameter(Idx) = CMB_EventParameter_SecondEvent.AFTListSelectedValue
+                        MyTank.EventOperator(Idx) = CMB_EventOperator_SecondEvent.AFTListSelectedValue()
                         If Len(TXT_EventValue_SecondEvent.Text) > 0 Then
                             MyTank.EventValue(Idx) = CSingle(TXT_EventValue_SecondEvent.Text, False, False)
                             MyTank.EventValueUnits(Idx) = Trim(CMB_EventValueUnits_SecondEvent.Text)
@@ -233,10 +233,10 @@ Partial Friend Class TankForm
                             MyTank.EventValue(Idx) = 0.0
                             MyTank.EventValueUnits(Idx) = "None"
                         End If
-                        If CMB_EventFirstLocation_SecondEvent.SelectedIndex >= 0 Then MyTank.EventFirstLocation(Idx) = CMB_EventFirstLocation_SecondEvent.RENVEVIAListSelectedValue
-                        If CMB_EventFirstObject_SecondEvent.SelectedIndex >= 0 Then MyTank.EventFirstObject(Idx) = CMB_EventFirstObject_SecondEvent.RENVEVIAListSelectedValue
-                        If CMB_EventSecondLocation_SecondEvent.SelectedIndex >= 0 Then MyTank.EventSecondLocation(Idx) = CMB_EventSecondLocation_SecondEvent.RENVEVIAListSelectedValue
-                        If CMB_EventSecondObject_SecondEvent.SelectedIndex >= 0 Then MyTank.EventSecondObject(Idx) = CMB_EventSecondObject_SecondEvent.RENVEVIAListSelectedValue
+                        If CMB_EventFirstLocation_SecondEvent.SelectedIndex >= 0 Then MyTank.EventFirstLocation(Idx) = CMB_EventFirstLocation_SecondEvent.AFTListSelectedValue
+                        If CMB_EventFirstObject_SecondEvent.SelectedIndex >= 0 Then MyTank.EventFirstObject(Idx) = CMB_EventFirstObject_SecondEvent.AFTListSelectedValue
+                        If CMB_EventSecondLocation_SecondEvent.SelectedIndex >= 0 Then MyTank.EventSecondLocation(Idx) = CMB_EventSecondLocation_SecondEvent.AFTListSelectedValue
+                        If CMB_EventSecondObject_SecondEvent.SelectedIndex >= 0 Then MyTank.EventSecondObject(Idx) = CMB_EventSecondObject_SecondEvent.AFTListSelectedValue
                     End If
             End Select
         Next
@@ -312,7 +312,7 @@ Partial Friend Class TankForm
             ElseIf Not IsNumeric(.EditText) Then
                 Msg = "Only real numbers are allowed."
                 Msg = Msg & " Please enter a new value."
-                MsgBox(Msg, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+                MsgBox(Msg, MsgBoxStyle.Exclamation, AFTAppName)
                 e.Cancel = True
                 Exit Sub
             End If
@@ -331,7 +331,7 @@ Partial Friend Class TankForm
             ElseIf Not IsNumeric(.EditText) Then
                 Msg = "Only real numbers are allowed."
                 Msg = Msg & " Please enter a new value."
-                MsgBox(Msg, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+                MsgBox(Msg, MsgBoxStyle.Exclamation, AFTAppName)
                 e.Cancel = True
                 Exit Sub
             End If
@@ -372,7 +372,7 @@ Partial Friend Class TankForm
     Private Sub CMB_EventParameter_FirstEvent_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CMB_EventParameter_FirstEvent.SelectedIndexChanged
         With CMB_EventParameter_FirstEvent
             If .SelectedIndex >= 0 Then
-                LoadFieldsforEvent(CMB_EventParameter_FirstEvent.RENVEVIAListSelectedValue, FRM_EventTab_FirstEvent, Me, 0)
+                LoadFieldsforEvent(CMB_EventParameter_FirstEvent.AFTListSelectedValue, FRM_EventTab_FirstEvent, Me, 0)
             End If
         End With
     End Sub
@@ -380,7 +380,7 @@ Partial Friend Class TankForm
     Private Sub CMB_EventParameter_SecondEvent_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CMB_EventParameter_SecondEvent.SelectedIndexChanged
         With CMB_EventParameter_SecondEvent
             If .SelectedIndex >= 0 Then
-                LoadFieldsforEvent(CMB_EventParameter_SecondEvent.RENVEVIAListSelectedValue, FRM_EventTab_SecondEvent, Me, 1)
+                LoadFieldsforEvent(CMB_EventParameter_SecondEvent.AFTListSelectedValue, FRM_EventTab_SecondEvent, Me, 1)
             End If
         End With
     End Sub

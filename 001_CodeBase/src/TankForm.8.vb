@@ -56,10 +56,10 @@ Partial Class TankForm
     Public WithEvents OPT_DepthType_Elevation As System.Windows.Forms.RadioButton
 
     'Design Alerts
-    Public WithEvents LST_DesignAlerts As RENVEVIACheckedListBox
+    Public WithEvents LST_DesignAlerts As AFTCheckedListBox
 
     Public WithEvents CHK_SamePipeElev As System.Windows.Forms.CheckBox
-    Public WithEvents CMB_PipeDepthUnits As RENVEVIAComboBox
+    Public WithEvents CMB_PipeDepthUnits As AFTComboBox
 
     Friend WithEvents LBL_TankVolume As Label
     Friend WithEvents LBL_TankLevel As Label
@@ -246,7 +246,7 @@ Partial Class TankForm
 
         'is the listindex now checked?
         'Determine the index of the DAMgr
-        Dim ItemData As Integer = CType(LST_DesignAlerts.Items(e.Index), RENVEVIAListItem).Value
+        Dim ItemData As Integer = CType(LST_DesignAlerts.Items(e.Index), AFTListItem).Value
         ' Converting CheckState gives True for both Checked and Indeterminate.
         Dim ItemIsChecked As Boolean = e.NewValue
         Dim idx As Integer
@@ -337,7 +337,7 @@ Partial Class TankForm
                     & GRD_PipeData.Item(1, 6) & " " & CMB_PipeDepthUnits.Text
 
                 s = s & vbCrLf & "Would you like to continue?"
-                Dim i As Integer = MsgBox(s, MsgBoxStyle.Exclamation + MsgBoxStyle.OkCancel, RENVEVIAAppName)
+                Dim i As Integer = MsgBox(s, MsgBoxStyle.Exclamation + MsgBoxStyle.OkCancel, AFTAppName)
 
                 ' MsgBox returns 2 for Cancel.
                 If i = 2 Then ' cancel

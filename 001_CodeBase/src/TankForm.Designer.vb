@@ -37,31 +37,31 @@ Partial Friend Class TankForm
         End If
         MyBase.Dispose(Disposing)
     End Sub
-	Public WithEvents CMB_SameAs As CodeBase.RENVEVIAComboBox
+	Public WithEvents CMB_SameAs As CodeBase.AFTComboBox
 	Public WithEvents BTN_Jump As System.Windows.Forms.Button
-	Public WithEvents CMB_Name As CodeBase.RENVEVIAComboBox
+	Public WithEvents CMB_Name As CodeBase.AFTComboBox
 	Public WithEvents BTN_OK As System.Windows.Forms.Button
 	Public WithEvents BTN_Cancel As System.Windows.Forms.Button
 	Public WithEvents BTN_Help As System.Windows.Forms.Button
 	Public WithEvents TXT_JctNumber As System.Windows.Forms.TextBox
-	Public WithEvents CMB_CustomList As CodeBase.RENVEVIAComboBox
-	Public WithEvents CMB_MinPressureUnits As CodeBase.RENVEVIAComboBox
+	Public WithEvents CMB_CustomList As CodeBase.AFTComboBox
+	Public WithEvents CMB_MinPressureUnits As CodeBase.AFTComboBox
 	Public WithEvents TXT_MinPressure As System.Windows.Forms.TextBox
 	Public WithEvents CHK_MinPressure As System.Windows.Forms.CheckBox
-	Public WithEvents CMB_MaxPressureUnits As CodeBase.RENVEVIAComboBox
+	Public WithEvents CMB_MaxPressureUnits As CodeBase.AFTComboBox
 	Public WithEvents TXT_MaxPressure As System.Windows.Forms.TextBox
 	Public WithEvents CHK_MaxPressure As System.Windows.Forms.CheckBox
 	Public WithEvents TXT_Polytropic As System.Windows.Forms.TextBox
 	Public WithEvents LBL_Polytropic As System.Windows.Forms.Label
 	Public WithEvents FRM_Polytropic As System.Windows.Forms.GroupBox
 	Public WithEvents TXT_SurfacePressure As System.Windows.Forms.TextBox
-	Public WithEvents CMB_SurfacePressureUnits As CodeBase.RENVEVIAComboBox
-	Public WithEvents CMB_LiquidElevationUnits As CodeBase.RENVEVIAComboBox
+	Public WithEvents CMB_SurfacePressureUnits As CodeBase.AFTComboBox
+	Public WithEvents CMB_LiquidElevationUnits As CodeBase.AFTComboBox
 	Public WithEvents TXT_LiquidElevation As System.Windows.Forms.TextBox
 	Public WithEvents TXT_LiquidTemperature As System.Windows.Forms.TextBox
-	Public WithEvents CMB_LiquidTemperatureUnits As CodeBase.RENVEVIAComboBox
+	Public WithEvents CMB_LiquidTemperatureUnits As CodeBase.AFTComboBox
 	Public WithEvents TXT_LiquidDensity As System.Windows.Forms.TextBox
-	Public WithEvents CMB_LiquidDensityUnits As CodeBase.RENVEVIAComboBox
+	Public WithEvents CMB_LiquidDensityUnits As CodeBase.AFTComboBox
 	Public WithEvents CHK_UpdateDensity As System.Windows.Forms.CheckBox
 	Public WithEvents LBL_SurfacePressure As System.Windows.Forms.Label
 	Public WithEvents LBL_LiquidElevation As System.Windows.Forms.Label
@@ -78,11 +78,11 @@ Partial Friend Class TankForm
 	Public WithEvents CHK_KnownInitial_LiquidSurfaceLeval As System.Windows.Forms.CheckBox
 	Public WithEvents FRM_InitialState As System.Windows.Forms.GroupBox
 	Public WithEvents TXT_TankBottom As System.Windows.Forms.TextBox
-	Public WithEvents CMB_TankBottomUnits As CodeBase.RENVEVIAComboBox
+	Public WithEvents CMB_TankBottomUnits As CodeBase.AFTComboBox
 	Public WithEvents TXT_TankHeight As System.Windows.Forms.TextBox
-	Public WithEvents CMB_TankHeightUnits As CodeBase.RENVEVIAComboBox
+	Public WithEvents CMB_TankHeightUnits As CodeBase.AFTComboBox
 	Public WithEvents TXT_TankArea As System.Windows.Forms.TextBox
-	Public WithEvents CMB_TankAreaUnits As CodeBase.RENVEVIAComboBox
+	Public WithEvents CMB_TankAreaUnits As CodeBase.AFTComboBox
 	Public WithEvents OPT_TankArea_Variable As System.Windows.Forms.RadioButton
 	Public WithEvents OPT_TankArea_Constant As System.Windows.Forms.RadioButton
 	Public WithEvents LBL_TankBottom As System.Windows.Forms.Label
@@ -92,11 +92,11 @@ Partial Friend Class TankForm
 	Public WithEvents _FRM_TabFolder_0 As System.Windows.Forms.Panel
 	Public WithEvents TAB_ReservoirModel As C1.Win.C1Command.C1DockingTabPage
 	Public WithEvents CHK_BalanceTankConcentration As System.Windows.Forms.CheckBox
-	Public WithEvents CMB_TankPressureUnits As CodeBase.RENVEVIAComboBox
+	Public WithEvents CMB_TankPressureUnits As CodeBase.AFTComboBox
 	Public WithEvents TXT_TankPressure As System.Windows.Forms.TextBox
 	Public WithEvents TXT_TankTemperature As System.Windows.Forms.TextBox
-	Public WithEvents CMB_TankTemperatureUnits As CodeBase.RENVEVIAComboBox
-	Public WithEvents CMB_TankFluid As CodeBase.RENVEVIAComboBox
+	Public WithEvents CMB_TankTemperatureUnits As CodeBase.AFTComboBox
+	Public WithEvents CMB_TankFluid As CodeBase.AFTComboBox
 	Public WithEvents LBL_TankPressure As System.Windows.Forms.Label
 	Public WithEvents LBL_TankTemperature As System.Windows.Forms.Label
 	Public WithEvents LBL_TankFluid As System.Windows.Forms.Label

@@ -3,7 +3,7 @@ Partial Friend Class TeeWyeForm
     Implements iCommonJunctionForm
 
     Public WithEvents FRM_TransCalcMethod As System.Windows.Forms.GroupBox
-    Public WithEvents CMB_TansKCalc As RENVEVIAComboBox
+    Public WithEvents CMB_TansKCalc As AFTComboBox
     Public WithEvents TXT_MaxKValue As System.Windows.Forms.TextBox
     Public WithEvents LBL_MaxKValue As System.Windows.Forms.Label
     Public WithEvents _FRM_DesignAlerts As System.Windows.Forms.Panel
@@ -12,17 +12,17 @@ Partial Friend Class TeeWyeForm
     Public WithEvents BTN_DAAll As System.Windows.Forms.Button
     Public WithEvents BTN_DANone As System.Windows.Forms.Button
     Public WithEvents BTN_DAManager As System.Windows.Forms.Button
-    Public WithEvents LST_DesignAlerts As RENVEVIACheckedListBox
+    Public WithEvents LST_DesignAlerts As AFTCheckedListBox
 
 #Region "frmCommon Implementation"
 
-    Public ReadOnly Property cCMB_CustomList() As RENVEVIAComboBox Implements iCommonJunctionForm.cCMB_CustomList
+    Public ReadOnly Property cCMB_CustomList() As AFTComboBox Implements iCommonJunctionForm.cCMB_CustomList
         Get
             cCMB_CustomList = CMB_CustomList
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_Name() As RENVEVIAComboBox Implements iCommonJunctionForm.cCMB_Name
+    Public ReadOnly Property cCMB_Name() As AFTComboBox Implements iCommonJunctionForm.cCMB_Name
         Get
             cCMB_Name = CMB_Name
         End Get
@@ -93,24 +93,24 @@ Partial Friend Class TeeWyeForm
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_ElevationUnits() As RENVEVIAComboBox Implements iCommonJunctionForm.cCMB_ElevationUnits
+    Public ReadOnly Property cCMB_ElevationUnits() As AFTComboBox Implements iCommonJunctionForm.cCMB_ElevationUnits
         Get
             cCMB_ElevationUnits = CMB_ElevationUnits
         End Get
     End Property
-    Public ReadOnly Property cCMB_IconSize() As RENVEVIAComboBox Implements iCommonJunctionForm.cCMB_IconSize
+    Public ReadOnly Property cCMB_IconSize() As AFTComboBox Implements iCommonJunctionForm.cCMB_IconSize
         Get
             cCMB_IconSize = CMB_IconSize
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_InitialPressureUnits() As RENVEVIAComboBox Implements iCommonJunctionForm.cCMB_InitialPressureUnits
+    Public ReadOnly Property cCMB_InitialPressureUnits() As AFTComboBox Implements iCommonJunctionForm.cCMB_InitialPressureUnits
         Get
             cCMB_InitialPressureUnits = CMB_InitialPressureUnits
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_InitialTemperatureUnits() As RENVEVIAComboBox Implements iCommonJunctionForm.cCMB_InitialTemperatureUnits
+    Public ReadOnly Property cCMB_InitialTemperatureUnits() As AFTComboBox Implements iCommonJunctionForm.cCMB_InitialTemperatureUnits
         Get
             cCMB_InitialTemperatureUnits = CMB_InitialTemperatureUnits
         End Get
@@ -224,9 +224,9 @@ Partial Friend Class TeeWyeForm
             cOPT_SpecialCondition_Alt2 = New System.Windows.Forms.RadioButton
         End Get
     End Property
-    Public ReadOnly Property cCMB_BaseAreaType() As RENVEVIAComboBox Implements iCommonJunctionForm.cCMB_BaseAreaType
+    Public ReadOnly Property cCMB_BaseAreaType() As AFTComboBox Implements iCommonJunctionForm.cCMB_BaseAreaType
         Get
-            cCMB_BaseAreaType = New RENVEVIAComboBox
+            cCMB_BaseAreaType = New AFTComboBox
         End Get
     End Property
     Public ReadOnly Property cTXT_UserBaseArea() As System.Windows.Forms.TextBox Implements iCommonJunctionForm.cTXT_UserBaseArea
@@ -234,9 +234,9 @@ Partial Friend Class TeeWyeForm
             cTXT_UserBaseArea = New System.Windows.Forms.TextBox
         End Get
     End Property
-    Public ReadOnly Property cCMB_UserBaseAreaUnits() As RENVEVIAComboBox Implements iCommonJunctionForm.cCMB_UserBaseAreaUnits
+    Public ReadOnly Property cCMB_UserBaseAreaUnits() As AFTComboBox Implements iCommonJunctionForm.cCMB_UserBaseAreaUnits
         Get
-            cCMB_UserBaseAreaUnits = New RENVEVIAComboBox
+            cCMB_UserBaseAreaUnits = New AFTComboBox
         End Get
     End Property
     Public ReadOnly Property cTXT_BaseArea() As System.Windows.Forms.TextBox Implements iCommonJunctionForm.cTXT_BaseArea
@@ -318,7 +318,7 @@ Partial Friend Class TeeWyeForm
                 TAB_Sizing.TabVisible = False
             End If
         End If
-        SetTabStopsInRENVEVIAListBox(LST_CostsInfo, (New Integer() {50}))
+        SetTabStopsInAFTListBox(LST_CostsInfo, (New Integer() {50}))
         ' Hides the sizing tab at this complexity level even if the cost-report branch above has
         ' just shown it.
         If ComplexityLevel >= 100 Then

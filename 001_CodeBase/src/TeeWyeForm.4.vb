@@ -32,7 +32,7 @@ Partial Friend Class TeeWyeForm
 				For i = 1 To 3
 					' The item value keeps the signed pipe number, and only the text uses the
 					' absolute value, for example "P12".
-					CMB_Pipes_a.RENVEVIAListAdd("P" & ToSTR(System.Math.Abs(FormJctObj.PipeNumber(i))), FormJctObj.PipeNumber(i))
+					CMB_Pipes_a.AFTListAdd("P" & ToSTR(System.Math.Abs(FormJctObj.PipeNumber(i))), FormJctObj.PipeNumber(i))
 				Next i
 				CMB_Pipes_a.BindEnd()
 				' ComboIndex is still 0 here, so each list first selects the first pipe. The loop
@@ -41,14 +41,14 @@ Partial Friend Class TeeWyeForm
 				
 				CMB_Pipes_b.BindStart()
 				For i = 1 To 3
-					CMB_Pipes_b.RENVEVIAListAdd("P" & ToSTR(System.Math.Abs(FormJctObj.PipeNumber(i))), FormJctObj.PipeNumber(i))
+					CMB_Pipes_b.AFTListAdd("P" & ToSTR(System.Math.Abs(FormJctObj.PipeNumber(i))), FormJctObj.PipeNumber(i))
 				Next i
 				CMB_Pipes_b.BindEnd()
 				CMB_Pipes_b.SelectedIndex = ComboIndex
 				
 				CMB_Pipes_c.BindStart()
 				For i = 1 To 3
-					CMB_Pipes_c.RENVEVIAListAdd("P" & ToSTR(System.Math.Abs(FormJctObj.PipeNumber(i))), FormJctObj.PipeNumber(i))
+					CMB_Pipes_c.AFTListAdd("P" & ToSTR(System.Math.Abs(FormJctObj.PipeNumber(i))), FormJctObj.PipeNumber(i))
 				Next i
 				CMB_Pipes_c.BindEnd()
 				CMB_Pipes_c.SelectedIndex = ComboIndex
@@ -222,7 +222,7 @@ Partial Friend Class TeeWyeForm
 		' The parent entry is inserted at the top, but nothing is selected, so loading never
 		' applies parent data on its own.
 		If ComboIndex > 0 Then
-			Call CMB_SameAs.RENVEVIAListInsert(0, "Parent Junction Data", ComboIndex)
+			Call CMB_SameAs.AFTListInsert(0, "Parent Junction Data", ComboIndex)
 			CMB_SameAs.SelectedIndex = -1
 		End If
 		
@@ -253,7 +253,7 @@ Partial Friend Class TeeWyeForm
 	Private Sub LST_Undefined_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles LST_Undefined.SelectedIndexChanged
 		With LST_Undefined
 			' Clearing every selection keeps the undefined-data list display only.
-			If .RENVEVIAList.Count > 0 Then
+			If .AFTList.Count > 0 Then
 				.SelectedIndex = -1
 			End If
 		End With
@@ -303,9 +303,9 @@ Partial Friend Class TeeWyeForm
 			' With CurrentJctIndex 0 the pipe combos are empty and disabled, so the pipe order is
 			' left untouched.
 			If CurrentJctIndex > 0 Then
-				Pipes(1) = CMB_Pipes_a.RENVEVIAListSelectedValue()
-				Pipes(2) = CMB_Pipes_b.RENVEVIAListSelectedValue()
-				Pipes(3) = CMB_Pipes_c.RENVEVIAListSelectedValue()
+				Pipes(1) = CMB_Pipes_a.AFTListSelectedValue()
+				Pipes(2) = CMB_Pipes_b.AFTListSelectedValue()
+				Pipes(3) = CMB_Pipes_c.AFTListSelectedValue()
 				FormJctObj.JTeeWye.SetPipeOrder(FormJctObj, Pipes(1), Pipes(2), Pipes(3))
 			End If
 			.LossType = GetOption(FRM_LossType, -1)
@@ -313,7 +313,7 @@ Partial Friend Class TeeWyeForm
 
 		TransferOptimizationData()
 
-		Dim Item As RENVEVIAListItem
+		Dim Item As AFTListItem
 		With FormJctObj
 			' Alerts are rebuilt from the checked list rather than merged, so unchecking an item
 			' removes it.

@@ -35,7 +35,7 @@ Partial Class TeeWyeForm
 	Public WithEvents _FRM_TabFolder_0 As System.Windows.Forms.Panel
 	Public WithEvents TAB_TeeWyeModel As C1.Win.C1Command.C1DockingTabPage
 	Public WithEvents BTN_ChangeIcon As System.Windows.Forms.Button
-	Public WithEvents CMB_IconSize As RENVEVIAComboBox
+	Public WithEvents CMB_IconSize As AFTComboBox
 	Public WithEvents CHK_DefaultIconSize As System.Windows.Forms.CheckBox
 	Public WithEvents IMG_Icon As System.Windows.Forms.PictureBox
 	Public WithEvents LBL_IconSize As System.Windows.Forms.Label
@@ -44,8 +44,8 @@ Partial Class TeeWyeForm
 	Public WithEvents LBL_DesignFactorJct As System.Windows.Forms.Label
 	Public WithEvents FRM_Design As System.Windows.Forms.GroupBox
 	Public WithEvents TXT_InitialTemperature As System.Windows.Forms.TextBox
-	Public WithEvents CMB_InitialTemperatureUnits As RENVEVIAComboBox
-	Public WithEvents CMB_InitialPressureUnits As RENVEVIAComboBox
+	Public WithEvents CMB_InitialTemperatureUnits As AFTComboBox
+	Public WithEvents CMB_InitialPressureUnits As AFTComboBox
 	Public WithEvents TXT_InitialPressure As System.Windows.Forms.TextBox
 	Public WithEvents OPT_InitialPressure_Pressure As System.Windows.Forms.RadioButton
 	Public WithEvents OPT_InitialPressure_Head As System.Windows.Forms.RadioButton
@@ -57,7 +57,7 @@ Partial Class TeeWyeForm
 	Public WithEvents FRM_Display As System.Windows.Forms.GroupBox
 	Public WithEvents _FRM_TabFolder_1 As System.Windows.Forms.Panel
 	Public WithEvents TAB_Optional As C1.Win.C1Command.C1DockingTabPage
-	Public WithEvents LST_CostsInfo As RENVEVIAListBox
+	Public WithEvents LST_CostsInfo As AFTListBox
 	Public WithEvents BTN_SetJctCost As System.Windows.Forms.Button
 	Public WithEvents OPT_IncludeCost_DoNotInclude As System.Windows.Forms.RadioButton
 	Public WithEvents OPT_IncludeCost_CostReportOnly As System.Windows.Forms.RadioButton

@@ -12,21 +12,21 @@ Partial Friend Class TeeWyeForm
     ''' the old control and attaches them to the new one.
     ''' </summary>
     Public ToolTip1 As System.Windows.Forms.ToolTip
-    Public WithEvents CMB_CustomList As CodeBase.RENVEVIAComboBox
-    Public WithEvents CMB_SameAs As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_CustomList As CodeBase.AFTComboBox
+    Public WithEvents CMB_SameAs As CodeBase.AFTComboBox
     Public WithEvents TXT_Elevation As System.Windows.Forms.TextBox
-    Public WithEvents CMB_ElevationUnits As RENVEVIAComboBox
+    Public WithEvents CMB_ElevationUnits As AFTComboBox
     Public WithEvents FRM_Elevation As System.Windows.Forms.GroupBox
     Public WithEvents TXT_JctNumber As System.Windows.Forms.TextBox
     Public WithEvents BTN_Help As System.Windows.Forms.Button
     Public WithEvents BTN_Cancel As System.Windows.Forms.Button
     Public WithEvents BTN_OK As System.Windows.Forms.Button
-    Public WithEvents CMB_Name As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_Name As CodeBase.AFTComboBox
     Public WithEvents BTN_Jump As System.Windows.Forms.Button
     Public WithEvents CHK_SyncArrangement As System.Windows.Forms.CheckBox
-    Public WithEvents CMB_Pipes_a As CodeBase.RENVEVIAComboBox
-    Public WithEvents CMB_Pipes_b As CodeBase.RENVEVIAComboBox
-    Public WithEvents CMB_Pipes_c As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_Pipes_a As CodeBase.AFTComboBox
+    Public WithEvents CMB_Pipes_b As CodeBase.AFTComboBox
+    Public WithEvents CMB_Pipes_c As CodeBase.AFTComboBox
     Public WithEvents BTN_Left As System.Windows.Forms.Button
     Public WithEvents BTN_Right As System.Windows.Forms.Button
     Public WithEvents LBL_Message As System.Windows.Forms.Label

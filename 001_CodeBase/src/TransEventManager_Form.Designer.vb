@@ -42,7 +42,7 @@ Partial Class TransEventManager_Form
         Me.FRM_SimpleEventSection = New System.Windows.Forms.Panel()
         Me.GroupBox1 = New System.Windows.Forms.GroupBox()
         Me.BTN_DupeSimpleEvent = New System.Windows.Forms.Button()
-        Me.LST_SimpleEvents = New CodeBase.RENVEVIAListBox()
+        Me.LST_SimpleEvents = New CodeBase.AFTListBox()
         Me.BTN_DeleteSimpleEvent = New System.Windows.Forms.Button()
         Me.BTN_AddSimpleEvent = New System.Windows.Forms.Button()
         Me.FRM_SelectedSimpleEvent = New System.Windows.Forms.Panel()
@@ -477,7 +477,7 @@ Partial Class TransEventManager_Form
     Friend WithEvents BTN_OK As System.Windows.Forms.Button
     Friend WithEvents BTN_Cancel As System.Windows.Forms.Button
     Friend WithEvents FRM_SimpleEventSection As System.Windows.Forms.Panel
-    Friend WithEvents LST_SimpleEvents As CodeBase.RENVEVIAListBox
+    Friend WithEvents LST_SimpleEvents As CodeBase.AFTListBox
     Friend WithEvents FRM_MultiConditionEventSection As System.Windows.Forms.Panel
     Friend WithEvents FRM_SelectedSimpleEvent As System.Windows.Forms.Panel
     Friend WithEvents BTN_UpdateSimpleEvent As System.Windows.Forms.Button

@@ -131,7 +131,7 @@ Friend Class TransEventManager_Form
             TransientEventSimpleListLocal(CurrentSimpleEventIndex) = New TransientEventSimple(CurrentSimpleEventIndex, New TransientEvent(EventToUpdateUC), EventToUpdateUC.TXT_EventName.Text)
             ' The list item value is the numeric part of the key, for example 7 for S007, and is
             ' used to find the list position.
-            LST_SimpleEvents.RENVEVIAListChangeNameText(LST_SimpleEvents.RENVEVIAListGetIndex(CInt(CurrentSimpleEventIndex.Substring(1))), TransientEventSimpleListLocal.Item(CurrentSimpleEventIndex).Name)
+            LST_SimpleEvents.AFTListChangeNameText(LST_SimpleEvents.AFTListGetIndex(CInt(CurrentSimpleEventIndex.Substring(1))), TransientEventSimpleListLocal.Item(CurrentSimpleEventIndex).Name)
         End If
         LST_SimpleEvents.ResumeLayout()
         LST_SimpleEvents.Invalidate()
@@ -139,7 +139,7 @@ Friend Class TransEventManager_Form
 
     Private Sub LST_SimpleEvents_DrawItem(sender As Object, e As DrawItemEventArgs) Handles LST_SimpleEvents.DrawItem
         If e.Index <= -1 Then Exit Sub
-        Dim itm As RENVEVIAListItem = CType(LST_SimpleEvents.Items(e.Index), RENVEVIAListItem)
+        Dim itm As AFTListItem = CType(LST_SimpleEvents.Items(e.Index), AFTListItem)
         ' The text starts 18 pixels in, to leave room for the 16-pixel flag icon.
         Dim sz As New RectangleF(e.Bounds.X + 18, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height)
         e.DrawBackground()
@@ -165,10 +165,10 @@ Friend Class TransEventManager_Form
             ' The handler does nothing when the chosen item is already the current event.
             ' Otherwise the editor would be rebuilt from the stored event and its unsaved edits
             ' replaced.
-            If CurrentSimpleEventIndex <> "" AndAlso LST_SimpleEvents.RENVEVIAListSelectedValue = CInt(CurrentSimpleEventIndex.Substring(1)) Then Exit Sub
+            If CurrentSimpleEventIndex <> "" AndAlso LST_SimpleEvents.AFTListSelectedValue = CInt(CurrentSimpleEventIndex.Substring(1)) Then Exit Sub
 
             If LST_SimpleEvents.SelectedIndex >= 0 Then
-                CurrentSimpleEventIndex = "S" & Format(LST_SimpleEvents.RENVEVIAListSelectedValue(), "000")
+                CurrentSimpleEventIndex = "S" & Format(LST_SimpleEvents.AFTListSelectedValue(), "000")
                 LoadSelectedSimpleEvent(TransientEventSimpleListLocal.Item(CurrentSimpleEventIndex))
                 BTN_DupeSimpleEvent.Enabled = True
                 BTN_DeleteSimpleEvent.Enabled = True
@@ -186,11 +186,11 @@ Friend Class TransEventManager_Form
 
     End Sub
 
-    Private Function GetEventFromMultiConditionEventCombo(Combo As RENVEVIAComboBox) As ITransientEvent
+    Private Function GetEventFromMultiConditionEventCombo(Combo As AFTComboBox) As ITransientEvent
         ' The first character of the selected text chooses the list: S for simple, M for
         ' multi-condition. Any other prefix returns Nothing.
-        Dim Pre As String = CType(Combo.RENVEVIAListSelectedNameText()(0), String)
-        Dim IDX As Integer = Combo.RENVEVIAListSelectedValue
+        Dim Pre As String = CType(Combo.AFTListSelectedNameText()(0), String)
+        Dim IDX As Integer = Combo.AFTListSelectedValue
         Select Case Pre
             Case "S" 'simple event
                 Return TransientEventSimpleListLocal(IDX)
@@ -205,11 +205,11 @@ Friend Class TransEventManager_Form
         LST_SimpleEvents.SuspendLayout()
         LST_SimpleEvents.BindStart()
         For Each Index As String In TransientEventSimpleListLocal.Keys
-            LST_SimpleEvents.RENVEVIAListAdd(TransientEventSimpleListLocal(Index).Name, CInt(Index.Substring(1)))
+            LST_SimpleEvents.AFTListAdd(TransientEventSimpleListLocal(Index).Name, CInt(Index.Substring(1)))
         Next Index
         LST_SimpleEvents.BindEnd()
         If EventToSelect <> "" Then
-            LST_SimpleEvents.RENVEVIAListSetSelectedItem(CInt(EventToSelect.Substring(1)), True)
+            LST_SimpleEvents.AFTListSetSelectedItem(CInt(EventToSelect.Substring(1)), True)
             LoadSelectedSimpleEvent(TransientEventSimpleListLocal(EventToSelect))
         Else
             LST_SimpleEvents.SelectedIndex = -1
@@ -397,9 +397,9 @@ Friend Class TransEventManager_Form
         ' the loop without any change.
         Do
             If GT.ShowDialog() = DialogResult.OK Then
-                ' Names in EventList are keyed by CommonStrings.ToUpperRENVEVIA of the trimmed name
+                ' Names in EventList are keyed by CommonStrings.ToUpperAFT of the trimmed name
                 ' followed by one space, so the lookup must build the key the same way.
-                If EventMultiCondition_UCTree.EventList.ContainsKey(CommonStrings.ToUpperRENVEVIA(GT.TXT_Name.Text.Trim) & " ") Then
+                If EventMultiCondition_UCTree.EventList.ContainsKey(CommonStrings.ToUpperAFT(GT.TXT_Name.Text.Trim) & " ") Then
                     ShowMessage("Choose a unique Multi-Condition Event name.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me)
                     Dropvar = False
                 Else
@@ -497,7 +497,7 @@ Friend Class TransEventManager_Form
         Dim Dropvar As Boolean
         Do
             If GT.ShowDialog = DialogResult.OK Then
-                If EventMultiCondition_UCTree.EventList.ContainsKey(CommonStrings.ToUpperRENVEVIA(GT.TXT_Name.Text.Trim) & " ") Then
+                If EventMultiCondition_UCTree.EventList.ContainsKey(CommonStrings.ToUpperAFT(GT.TXT_Name.Text.Trim) & " ") Then
                     ShowMessage("Choose a unique Multi-Condition Event name.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me)
                     Dropvar = False
                 Else
@@ -520,7 +520,7 @@ Friend Class TransEventManager_Form
         Dim Dropvar As Boolean
         Do
             If GT.ShowDialog = DialogResult.OK Then
-                If EventMultiCondition_UCTree.EventList.ContainsKey(CommonStrings.ToUpperRENVEVIA(GT.TXT_Name.Text.Trim) & " ") Then
+                If EventMultiCondition_UCTree.EventList.ContainsKey(CommonStrings.ToUpperAFT(GT.TXT_Name.Text.Trim) & " ") Then
                     ShowMessage("Choose a Unique Multi-Condition Event Name.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me)
                     Dropvar = False
                 Else

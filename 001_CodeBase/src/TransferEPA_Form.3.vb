@@ -29,7 +29,7 @@ Partial Friend Class TransferEPA_Form
 
         'Check if pipes contain intermediate node elevations. If so, warn export
         Dim doesNodesExist = False
-        For Each _pipe As Pipe_Cls In PipeObj
+        For Each _pipe As CPipe In PipeObj
             If _pipe Is Nothing Then
             ElseIf _pipe.NumLengthSegments > 1 Then
                 doesNodesExist = True
@@ -73,8 +73,8 @@ Partial Friend Class TransferEPA_Form
     Private Sub Export(ByVal file As Integer)
         'Description: Called when the user presses the Export button on the TransferEPA_Form form
         Dim EPA As EPA_Info
-        Dim JUNCTION As JunctionCommon
-        Dim PIPE As Pipe_Cls
+        Dim JUNCTION As CJctCommon
+        Dim PIPE As CPipe
         Dim i As Integer, NumCurves As Integer = 0
         Dim upBkendNum As Integer
         Dim downBkendNum As Integer
@@ -522,10 +522,10 @@ Partial Friend Class TransferEPA_Form
     ''' otherwise it goes 32 units to the left. The bookend takes the junction's elevation. With
     ''' center (300, 200), Xmax 1000 and Ymax 800, the left placement gives (-232, 200).
     ''' </summary>
-    Friend Sub AddUpstreamBookend(ByVal JUNCTION As JunctionCommon, ByVal isVertical As Boolean, ByRef nextBookendNumber As Integer, ByVal export As EPA_Info, ByVal Xmax As Double, ByVal Ymax As Double)
+    Friend Sub AddUpstreamBookend(ByVal JUNCTION As CJctCommon, ByVal isVertical As Boolean, ByRef nextBookendNumber As Integer, ByVal export As EPA_Info, ByVal Xmax As Double, ByVal Ymax As Double)
         'Description: Adds a upstream bookend before a junction. Used for adding the upstream bookend to a pump, valve or control value
         'Arguments: export:     EPA_Info object to add bookend to
-        '           JUNCTION:   JunctionCommon object that bookend will be added in front of
+        '           JUNCTION:   CJctCommon object that bookend will be added in front of
         '           nextBookendNumber:  number for the next bookend junction, incremented when a bookend is added
 
         'If JUNCTION does not have an upstream pipe OR the upstream pipe is not a bookend, add a bookend junction
@@ -549,10 +549,10 @@ Partial Friend Class TransferEPA_Form
     ''' otherwise it goes 32 units to the right. With center (300, 200), Xmax 1000 and Ymax 800, the
     ''' right placement gives (-168, 200).
     ''' </summary>
-    Friend Sub AddDownstreamBookend(ByVal JUNCTION As JunctionCommon, ByVal isVertical As Boolean, ByRef nextBookendNumber As Integer, ByVal export As EPA_Info, ByVal Xmax As Double, ByVal Ymax As Double)
+    Friend Sub AddDownstreamBookend(ByVal JUNCTION As CJctCommon, ByVal isVertical As Boolean, ByRef nextBookendNumber As Integer, ByVal export As EPA_Info, ByVal Xmax As Double, ByVal Ymax As Double)
         'Description: Adds a downstream bookend after a junction. Used for adding the downstream bookend to a pump, valve or control value
         '   Arguments: export:     EPA_Info object to add bookend to
-        '           JUNCTION:   JunctionCommon object that bookend will be added after
+        '           JUNCTION:   CJctCommon object that bookend will be added after
         '           nextBookendNumber:  number for the next bookend junction, incremented when a bookend is added
 
         'If JUNCTION does not have an downstream pipe OR the downstream pipe is not a bookend, add a bookend junction

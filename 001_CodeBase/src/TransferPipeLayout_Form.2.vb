@@ -108,12 +108,12 @@ Partial Friend Class TransferPipeLayout_Form
             ' The loops above disable the status bar's parent along with everything else, so it is
             ' switched back on while importing.
             FORMWorkspace.SBR.GetBarControl().Parent.Enabled = True
-            RENVEVIABarEnable(FORMWorkspace.SBR, True)
+            AFTBarEnable(FORMWorkspace.SBR, True)
         End If
 
         ' Main RenveviaBar
-        RENVEVIABarEnable(FORMMDI.ts_Main, Not Allow)
-        RENVEVIABarEnable(FORMMDI.tsb_Common, Not Allow)
+        AFTBarEnable(FORMMDI.ts_Main, Not Allow)
+        AFTBarEnable(FORMMDI.tsb_Common, Not Allow)
 
         ' Dock documents are blocked from activation while importing and released again when Allow
         ' is False.

@@ -144,7 +144,7 @@ Partial Friend Class TransferPipeLayout_Form
 			pipenumber = FindAvailPipeNum(MaxPipeIndex)
 			' Preserve keeps every existing pipe while the array grows by one slot.
 			ReDim Preserve PipeObj(MaxPipeIndex)
-			PipeObj(pipeindex) = New Pipe_Cls
+			PipeObj(pipeindex) = New CPipe
 			PipeObj(pipeindex).PipeIndex = MaxPipeIndex
 			PipeObj(pipeindex).GoPipe.RENVEVIAPipe = PipeObj(MaxPipeIndex)
 			FORMWorkspace.DiagramWS.AllowSelect = False
@@ -385,7 +385,7 @@ Partial Friend Class TransferPipeLayout_Form
 		FORMWorkspace.DiagramWS.Selection.Add(TempObjects(index))
 	End Sub
 
-	Private Sub PCFSetBendProperties(ByRef Jct As JunctionCommon, ByVal PCFObj As PCFObject)
+	Private Sub PCFSetBendProperties(ByRef Jct As CJctCommon, ByVal PCFObj As PCFObject)
 		If Jct.JElbow Is Nothing Then Exit Sub
 		' An angle of 0 or less leaves the elbow's existing angle.
 		If PCFObj.PropBendAngle > 0 Then

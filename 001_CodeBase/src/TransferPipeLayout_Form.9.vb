@@ -43,7 +43,7 @@ Partial Friend Class TransferPipeLayout_Form
             Dim ProgressBar As General_ProgressBar_Form
             ProgressBar = New General_ProgressBar_Form()
             ProgressBar.StartPosition = FormStartPosition.CenterScreen
-            ProgressBar.SetUpProgressBarForm(GlobalDeclarations.RENVEVIAAppName, "Creating Pipes and Junctions. Please Wait...", PCFObjs.Count, True)
+            ProgressBar.SetUpProgressBarForm(GlobalDeclarations.AFTAppName, "Creating Pipes and Junctions. Please Wait...", PCFObjs.Count, True)
             ProgressBar.Show()
 
             Dim ProgRef As Integer = 1
@@ -311,7 +311,7 @@ SkipObject:
         'if it's a new junction type (that hasn't previously been placed on the workspace) it will not have an icon index and rotation
         'auto determine the icon and rotation given the pipe angles
         Dim Key As String
-        For Each j As JunctionCommon In JctObj
+        For Each j As CJctCommon In JctObj
             If j Is Nothing = False _
                 AndAlso j.JctType <> JunctionTypeEnum.BRANCH Then
                 'junction is an import - either by dragging and dropping a PCF onto a workspace
@@ -449,13 +449,13 @@ SkipObject:
     Public Sub SelectAll()
         Try
             ' Both lists are cleared after use, so a second call selects nothing more.
-            For Each j As JunctionCommon In TempSelectedJunctions
+            For Each j As CJctCommon In TempSelectedJunctions
                 j.Selected = True
                 FORMWorkspace.DiagramWS.Selection.Add(j.GoJunction.Image)
             Next
             TempSelectedJunctions.Clear()
 
-            For Each p As Pipe_Cls In TempSelectedPipes
+            For Each p As CPipe In TempSelectedPipes
                 p.Selected = True
                 FORMWorkspace.DiagramWS.Selection.Add(p.GoPipe)
             Next

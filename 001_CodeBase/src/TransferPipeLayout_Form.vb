@@ -60,8 +60,8 @@ Partial Friend Class TransferPipeLayout_Form
     ''' Starts at 1, not 0.
     ''' </summary>
     Dim CurrentAppNumber As Integer = 1
-    Dim TempSelectedJunctions As New List(Of JunctionCommon)
-    Dim TempSelectedPipes As New List(Of Pipe_Cls)
+    Dim TempSelectedJunctions As New List(Of CJctCommon)
+    Dim TempSelectedPipes As New List(Of CPipe)
     Dim LastFile As String = ""
     Private frmProps As System.Windows.Forms.Form
     Dim nodes As New Dictionary(Of String, Cnode)

@@ -600,7 +600,7 @@ Partial Module UNITS
 
     End Sub
 
-    Public Sub FillAndSelectUnits(ByRef LocalControl As RENVEVIACheckedListBox, ByRef FamilyType As Integer)
+    Public Sub FillAndSelectUnits(ByRef LocalControl As AFTCheckedListBox, ByRef FamilyType As Integer)
 
         'DESCRIPTION:
         'Accepts a check listbox control and a unit family type such as UNIT_H.
@@ -626,7 +626,7 @@ Partial Module UNITS
                 If UnitFamily(FamilyType).UnitType(Index).Status <> UF_NOT_DEFINED Then
 
                     'Now that these units are supported, we need to always show them
-                    .RENVEVIAListAdd(UnitFamily(FamilyType).UnitType(Index).Name & "",
+                    .AFTListAdd(UnitFamily(FamilyType).UnitType(Index).Name & "",
                                 Index)
 
 
@@ -643,7 +643,7 @@ Partial Module UNITS
                 ' Checks are set in a second pass after BindEnd and are looked up by unit name. A
                 ' checked box therefore means UF_ENABLED.
                 If UnitFamily(FamilyType).UnitType(Index).Status = UF_ENABLED Then
-                    .SetItemChecked(.RENVEVIAListGetIndex(UnitFamily(FamilyType).UnitType(Index).Name), True)
+                    .SetItemChecked(.AFTListGetIndex(UnitFamily(FamilyType).UnitType(Index).Name), True)
                 End If
             Next Index
             ' This clears the highlight but leaves the checks in place.
@@ -653,7 +653,7 @@ Partial Module UNITS
 
     End Sub
 
-    Public Sub FillFamilyTypes(ByRef LocalControl As RENVEVIAListBox, ByRef ShowDefaults As Boolean,
+    Public Sub FillFamilyTypes(ByRef LocalControl As AFTListBox, ByRef ShowDefaults As Boolean,
                                ByRef RemoveWordUnits As Boolean)
 
         'DESCRIPTION:
@@ -692,7 +692,7 @@ Partial Module UNITS
                     If ShowDefaults = True Then LbCaption = LbCaption & vbTab & COMPDATA.ParameterData.PreferredUnits(FamilyIndex)
 
                     'Add the caption
-                    .RENVEVIAListAdd(LbCaption, FamilyIndex)
+                    .AFTListAdd(LbCaption, FamilyIndex)
 
 
                 End If

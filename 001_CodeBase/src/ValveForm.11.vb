@@ -35,9 +35,9 @@ Partial Friend Class ValveForm
             For i = 1 To ADDLOSSMGR(2).count
                 Select Case ADDLOSSMGR(2).Item(i).Source
                     Case CAddLoss.addlossSourceEnum.addlossSourceUser
-                        .RENVEVIAListAdd(ADDLOSSMGR(2).Item(i).GetDisplayName(2, True), ADDLOSSMGR(2).LossItemIndex(i))
+                        .AFTListAdd(ADDLOSSMGR(2).Item(i).GetDisplayName(2, True), ADDLOSSMGR(2).LossItemIndex(i))
                     Case CAddLoss.addlossSourceEnum.addlossSourceCrane, CAddLoss.addlossSourceEnum.addlossSourceIdelchik, CAddLoss.addlossSourceEnum.addlossSourceMiller
-                        .RENVEVIAListAdd(ADDLOSSMGR(2).Item(i).GetDisplayName(2, True), ADDLOSSMGR(2).LossItemIndex(i))
+                        .AFTListAdd(ADDLOSSMGR(2).Item(i).GetDisplayName(2, True), ADDLOSSMGR(2).LossItemIndex(i))
                 End Select
             Next i
 
@@ -45,7 +45,7 @@ Partial Friend Class ValveForm
 
             ' The first entry is selected only when nothing is selected yet, so a selection made
             ' before the reload survives.
-            If .RENVEVIAList.Count > 0 And .SelectedIndex < 0 Then
+            If .AFTList.Count > 0 And .SelectedIndex < 0 Then
                 .SelectedIndex = 0
             End If
         End With
@@ -99,7 +99,7 @@ Partial Friend Class ValveForm
         ' but the selection is cleared so the combo does not select it.
         i = ScenarioMgr.FindParentArrayIndex(1, JctObj(CurrentJctIndex).Number)
         If i > 0 Then
-            CMB_SameAs.RENVEVIAListInsert(0, "Parent Junction Data", i)
+            CMB_SameAs.AFTListInsert(0, "Parent Junction Data", i)
             CMB_SameAs.SelectedIndex = -1
         End If
         Load_ValveData()
@@ -150,7 +150,7 @@ Partial Friend Class ValveForm
 
         With CMB_GenericValves
             If .SelectedIndex = -1 Then Exit Sub
-            If CMB_GenericValves.RENVEVIAListSelectedValue() = 0 Then
+            If CMB_GenericValves.AFTListSelectedValue() = 0 Then
                 'We are processing a user valve.
                 Exit Sub
             End If
@@ -160,7 +160,7 @@ Partial Friend Class ValveForm
         Call CommonControls.ClearOptions(FRM_LossModel)
         OPT_Loss_KConstant.Checked = True
 
-        MVindex = CMB_GenericValves.RENVEVIAListSelectedValue()
+        MVindex = CMB_GenericValves.AFTListSelectedValue()
         ' The message is shown for a Crane valve of unknown diameter when the first valve source
         ' option is selected. Because And is used, every part of the test is evaluated.
         If D <= 0 And ADDLOSSMGR.AddLossItem(MVindex).Source = CAddLoss.addlossSourceEnum.addlossSourceCrane And CommonControls.GetOption(FRM_ValveSource, -1) = 0 Then
@@ -222,7 +222,7 @@ Partial Friend Class ValveForm
         Dim ctr As Integer, Row As Integer
         ' Only elements 2 to 9 are used, so the grid column number can index the array directly.
         Dim xarray(9) As Single
-        Dim item As RENVEVIAListItem
+        Dim item As AFTListItem
         Dim s As String
         Dim DataSource As datasourceEnum
 
@@ -250,7 +250,7 @@ Partial Friend Class ValveForm
             ' A handbook source with no valve selected falls back to a user source, with both loss
             ' IDs zeroed.
             If .ValveSource = valveSourceEnum.valveSourceHandbook Then
-                .AddLossIndex = CMB_GenericValves.RENVEVIAListSelectedValue()
+                .AddLossIndex = CMB_GenericValves.AFTListSelectedValue()
                 If .AddLossIndex > 0 Then
                     .AddLossID = ADDLOSSMGR.AddLossItem(.AddLossIndex).ID
                 Else
@@ -281,7 +281,7 @@ Partial Friend Class ValveForm
             .CvKvFromTable = 0
 
             If .ValveSource = valveSourceEnum.valveSourceDarby3K Then
-                .Darby3KLossType = CMB_AltLoss.RENVEVIAListSelectedValue()
+                .Darby3KLossType = CMB_AltLoss.AFTListSelectedValue()
                 ' User-entered Darby 3K values are kept only for loss type 11. A blank box or any
                 ' other type stores -1, which here marks "not supplied".
                 If .Darby3KLossType = 11 And Len(TXT_Loss.Text) > 0 Then
@@ -300,7 +300,7 @@ Partial Friend Class ValveForm
                     .LossValueUser3 = -1
                 End If
             ElseIf .ValveSource = valveSourceEnum.valveSourceEquivLength Then
-                .EquivLengthLossType = CMB_AltLoss.RENVEVIAListSelectedValue()
+                .EquivLengthLossType = CMB_AltLoss.AFTListSelectedValue()
                 ' Resistance coefficient
                 If Len(TXT_Loss.Text) > 0 Then
                     .LossValueUser = CommonNumbers.CSingle(TXT_Loss.Text, False, False)
@@ -382,7 +382,7 @@ Partial Friend Class ValveForm
             End If
 
             .BaseAreaUnits = "None"
-            .BaseAreaType = CMB_BaseAreaType.RENVEVIAListSelectedValue()
+            .BaseAreaType = CMB_BaseAreaType.AFTListSelectedValue()
             ' A negative selection (nothing picked) is clamped to type 0. Only types 2 and up
             ' carry a user-entered area.
             If .BaseAreaType < 0 Then

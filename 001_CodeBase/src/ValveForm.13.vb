@@ -32,7 +32,7 @@ Partial Friend Class ValveForm
         'pipe area changes, as specified in ANSI/ISA-75.01.01-2012 (60534-2-1 MOD).
         message &= "Entering valve inner diameter allows calculation of pressure losses due to inlet and outlet"
         message &= " pipe area changes, as specified in ANSI/ISA-75.01.01-2012 (60534-2-1 MOD)."
-        MsgBox(message, MsgBoxStyle.Information, RENVEVIAAppName)
+        MsgBox(message, MsgBoxStyle.Information, AFTAppName)
     End Sub
     Private Sub BTN_FDInfo_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_FDInfo.Click
         Dim message As String
@@ -43,7 +43,7 @@ Partial Friend Class ValveForm
         message &= " If this value is available from the manufacturer, the manufacturer value should be used."
         message &= vbNewLine & vbNewLine
         message &= "If the flow is turbulent, FD does not impact results and is thus not needed."
-        MsgBox(message, MsgBoxStyle.Information, RENVEVIAAppName)
+        MsgBox(message, MsgBoxStyle.Information, AFTAppName)
     End Sub
     Private Sub BTN_FLInfo_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_FLInfo.Click
         Dim message As String
@@ -54,7 +54,7 @@ Partial Friend Class ValveForm
         message &= " If this value is available from the manufacturer, the manufacturer value should be used."
         message &= vbNewLine & vbNewLine
         message &= "If the flow is turbulent, FL does not impact results and is thus not needed."
-        MsgBox(message, MsgBoxStyle.Information, RENVEVIAAppName)
+        MsgBox(message, MsgBoxStyle.Information, AFTAppName)
     End Sub
     Private Sub BTN_IDInfo_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_IDInfo.Click
         Dim message As String
@@ -67,7 +67,7 @@ Partial Friend Class ValveForm
         message &= " this data will have no effect."
         message &= vbNewLine & vbNewLine
         message &= "If area change losses are accounted for elsewhere, this field should be left blank."
-        MsgBox(message, MsgBoxStyle.Information, RENVEVIAAppName)
+        MsgBox(message, MsgBoxStyle.Information, AFTAppName)
     End Sub
     Private Sub BTN_SetJctCost_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_SetJctCost.Click
         ' The cost manager works on JctObj slot 0. A junction at a positive index is copied there
@@ -118,7 +118,7 @@ Partial Friend Class ValveForm
         'PURPOSE: Transfer the optimization data from the screen to the
         '   the junction.
         '----------------------------------------------------------------
-        Dim LstItem As RENVEVIAListItem
+        Dim LstItem As AFTListItem
 		' The error handler below is installed only when EXE_Mode is False; otherwise errors
 		' propagate to the caller.
 		Dim cJunction As CJctValve
@@ -170,19 +170,19 @@ ERRORHANDLER:
 		' is unused.
 		With LST_Constraints
             NumConstraints = 0
-            For Index = 0 To .RENVEVIAList.Count - 1
+            For Index = 0 To .AFTList.Count - 1
                 If .GetItemChecked(Index) Then
 					NumConstraints = NumConstraints + 1
                     ReDim Preserve TempStr(NumConstraints)
-                    TempStr(NumConstraints) = LST_Constraints.RENVEVIAList(Index).Name
+                    TempStr(NumConstraints) = LST_Constraints.AFTList(Index).Name
                 End If
 			Next
 		End With
 
         Call Optimization.JctConstraints.LoadConstraintList(LST_Constraints, FormJctObj.JctType)
-		BTN_SelectConstraint_All.Enabled = (LST_Constraints.RENVEVIAList.Count > 0)
-		BTN_SelectConstraint_None.Enabled = (LST_Constraints.RENVEVIAList.Count > 0)
-        BTN_SelectConstraint_Invert.Enabled = (LST_Constraints.RENVEVIAList.Count > 0)
+		BTN_SelectConstraint_All.Enabled = (LST_Constraints.AFTList.Count > 0)
+		BTN_SelectConstraint_None.Enabled = (LST_Constraints.AFTList.Count > 0)
+        BTN_SelectConstraint_Invert.Enabled = (LST_Constraints.AFTList.Count > 0)
 
         If NumConstraints > 0 Then
             For j = 1 To NumConstraints
@@ -244,7 +244,7 @@ ErrHand:
             If Not IsNumeric(.EditText) Then
                 Message = "Only real numbers are allowed."
                 Message = Message & " Please enter a new value."
-                MsgBox(Message, MsgBoxStyle.Exclamation Or MsgBoxStyle.ApplicationModal, RENVEVIAAppName)
+                MsgBox(Message, MsgBoxStyle.Exclamation Or MsgBoxStyle.ApplicationModal, AFTAppName)
                 eventArgs.Cancel = True
                 GoTo ExitSub
             Else
@@ -391,7 +391,7 @@ ExitSub:
             If Not IsNumeric(.EditText) Then
                 Message = "Only real numbers are allowed."
                 Message = Message & " Please enter a new value."
-                MsgBox(Message, MsgBoxStyle.Exclamation Or MsgBoxStyle.ApplicationModal, RENVEVIAAppName)
+                MsgBox(Message, MsgBoxStyle.Exclamation Or MsgBoxStyle.ApplicationModal, AFTAppName)
                 e.Cancel = True
                 GoTo ExitSub
             End If
@@ -412,7 +412,7 @@ ExitSub:
             If Not IsNumeric(.EditText) Then
                 Message = "Only real numbers are allowed."
                 Message = Message & " Please enter a new value."
-                MsgBox(Message, MsgBoxStyle.Exclamation Or MsgBoxStyle.ApplicationModal, RENVEVIAAppName)
+                MsgBox(Message, MsgBoxStyle.Exclamation Or MsgBoxStyle.ApplicationModal, AFTAppName)
                 e.Cancel = True
                 GoTo ExitSub
             End If
@@ -459,7 +459,7 @@ ExitSub:
         ' The types differ only in K_Multi, whether the angles are forced to 180 degrees, and
         ' which coefficient becomes K. AbruptReduction must run before CalculateRedPortK so the
         ' forced angles are the ones used. A type outside 0-18 leaves K at its previous value.
-        Select Case CMB_RedPortType.RENVEVIAListSelectedValue
+        Select Case CMB_RedPortType.AFTListSelectedValue
             Case 0  'Abrupt reduction (6.1-1)
                 Call AbruptReduction()
                 Call CalculateRedPortK(8.0)

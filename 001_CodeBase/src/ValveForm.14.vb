@@ -65,14 +65,14 @@ Friend Partial Class ValveForm
             If .SelectedIndex >= 0 Then
                 ' The last argument, 0 here and 1 for the second event, tells LoadFieldsforEvent
                 ' which event slot the fields belong to.
-                LoadFieldsforEvent(CType(CMB_EventParameter_FirstEvent.RENVEVIAListSelectedValue(), GlobalMod.eventEnum), FRM_EventTab_FirstEvent, Me, 0)
+                LoadFieldsforEvent(CType(CMB_EventParameter_FirstEvent.AFTListSelectedValue(), GlobalMod.eventEnum), FRM_EventTab_FirstEvent, Me, 0)
             End If
         End With
     End Sub
     Private Sub CMB_EventParameter_SecondEvent_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles CMB_EventParameter_SecondEvent.SelectedIndexChanged
         With CMB_EventParameter_SecondEvent
             If .SelectedIndex >= 0 Then
-                LoadFieldsforEvent(CType(CMB_EventParameter_SecondEvent.RENVEVIAListSelectedValue(), GlobalMod.eventEnum), FRM_EventTab_SecondEvent, Me, 1)
+                LoadFieldsforEvent(CType(CMB_EventParameter_SecondEvent.AFTListSelectedValue(), GlobalMod.eventEnum), FRM_EventTab_SecondEvent, Me, 1)
             End If
         End With
     End Sub
@@ -119,7 +119,7 @@ Friend Partial Class ValveForm
 
         Dim BaseAreaType As GlobalMod.BaseAreaTypeEnum
         Try
-            BaseAreaType = CType(CMB_BaseAreaType.RENVEVIAListSelectedValue(), GlobalMod.BaseAreaTypeEnum)
+            BaseAreaType = CType(CMB_BaseAreaType.AFTListSelectedValue(), GlobalMod.BaseAreaTypeEnum)
         Catch
             ' If the selected item cannot be cast to BaseAreaTypeEnum, this returns an Integer -1,
             ' while every other path returns a Single, so callers should compare the value rather
@@ -314,7 +314,7 @@ Friend Partial Class ValveForm
         If OPT_ValveSource_Handbook.Checked = False Then Exit Sub
 
         FRM_LossModel.Height = 135
-        CMB_AltLoss.RENVEVIAList.Clear()
+        CMB_AltLoss.AFTList.Clear()
         CMB_AltLoss.Enabled = False
 
         ' The handbook valve list is loaded before the options are cleared and K is selected, so
@@ -386,8 +386,8 @@ Friend Partial Class ValveForm
         OPT_Loss_EquivLength.Visible = False
         LBL_EquivLengthTable_Units.Visible = False
         LBL_EquivLengthModified_Units.Visible = False
-        CMB_AltLoss.RENVEVIAList.Clear()
-        CMB_GenericValves.RENVEVIAList.Clear()
+        CMB_AltLoss.AFTList.Clear()
+        CMB_GenericValves.AFTList.Clear()
         CMB_GenericValves.Enabled = False
         CMB_AltLoss.Enabled = False
         FRM_ValveDef.Visible = False
@@ -463,7 +463,7 @@ Friend Partial Class ValveForm
     Friend Sub SetRedPortTypeImage()
 
         ' The selected value is compared with each redPortEnum member cast to Integer.
-        Select Case CMB_RedPortType.RENVEVIAListSelectedValue()
+        Select Case CMB_RedPortType.AFTListSelectedValue()
             Case CType(GlobalMod.redPortEnum.redportAngleValveType1, Integer)
                 IMG_RedPortType.Image = My.Resources.RedPort_AngleValveType1
                 IMG_LargeRedPortType.Image = My.Resources.RedPort_AngleValveType1

@@ -5,11 +5,11 @@ Partial Class ValveForm
     Public WithEvents IMG_Equation As System.Windows.Forms.PictureBox
     Public WithEvents TAB_Curve_ParametersAndConstants As C1.Win.C1Command.C1DockingTabPage
     Public WithEvents TAB_Curve As C1.Win.C1Command.C1DockingTab
-    Public WithEvents CMB_UserBaseAreaUnits As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_UserBaseAreaUnits As CodeBase.AFTComboBox
     Public WithEvents TXT_UserBaseArea As System.Windows.Forms.TextBox
-    Public WithEvents CMB_BaseAreaType As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_BaseAreaType As CodeBase.AFTComboBox
     Public WithEvents FRM_BaseAreaType As System.Windows.Forms.GroupBox
-    Public WithEvents CMB_GenericValves As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_GenericValves As CodeBase.AFTComboBox
     Public WithEvents OPT_ValveSource_User As System.Windows.Forms.RadioButton
     Public WithEvents OPT_ValveSource_Handbook As System.Windows.Forms.RadioButton
     Public WithEvents FRM_ValveSource As System.Windows.Forms.GroupBox
@@ -20,8 +20,8 @@ Partial Class ValveForm
     Public WithEvents OPT_Loss_ResistanceCurve As System.Windows.Forms.RadioButton
     Public WithEvents FRM_LossModel As System.Windows.Forms.GroupBox
     Public WithEvents TXT_BackTemperature As System.Windows.Forms.TextBox
-    Public WithEvents CMB_BackTemperatureUnits As CodeBase.RENVEVIAComboBox
-    Public WithEvents CMB_BackPressureUnits As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_BackTemperatureUnits As CodeBase.AFTComboBox
+    Public WithEvents CMB_BackPressureUnits As CodeBase.AFTComboBox
     Public WithEvents TXT_BackPressure As System.Windows.Forms.TextBox
     Public WithEvents OPT_BackPressureType_Pressure As System.Windows.Forms.RadioButton
     Public WithEvents OPT_BackPressureType_Head As System.Windows.Forms.RadioButton
@@ -55,10 +55,10 @@ Partial Class ValveForm
     Public WithEvents OPT_StartTransient_Time As System.Windows.Forms.RadioButton
     Public WithEvents OPT_StartTransient_Single As System.Windows.Forms.RadioButton
     Public WithEvents OPT_StartTransient_DualSequential As System.Windows.Forms.RadioButton
-    Public WithEvents CMB_EventParameter_FirstEvent As CodeBase.RENVEVIAComboBox
-    Public WithEvents CMB_EventValueUnits_FirstEvent As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_EventParameter_FirstEvent As CodeBase.AFTComboBox
+    Public WithEvents CMB_EventValueUnits_FirstEvent As CodeBase.AFTComboBox
     Public WithEvents TXT_EventValue_FirstEvent As System.Windows.Forms.TextBox
-    Public WithEvents CMB_EventFirstLocation_FirstEvent As CodeBase.RENVEVIAComboBox
-    Public WithEvents CMB_EventFirstObject_FirstEvent As CodeBase.RENVEVIAComboBox
-    Public WithEvents CMB_EventSecondLocation_FirstEvent As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_EventFirstLocation_FirstEvent As CodeBase.AFTComboBox
+    Public WithEvents CMB_EventFirstObject_FirstEvent As CodeBase.AFTComboBox
+    Public WithEvents CMB_EventSecondLocation_FirstEvent As CodeBase.AFTComboBox
 End Class

@@ -14,8 +14,8 @@ Partial Friend Class ValveForm
     ''' Handles clause on a field is bound to whichever control the field currently holds. Assigning
     ''' a new control to the field moves those handlers to it.
     ''' </summary>
-    Public WithEvents CMB_EventSecondObject_FirstEvent As RENVEVIAComboBox
-    Public WithEvents CMB_EventOperator_FirstEvent As RENVEVIAComboBox
+    Public WithEvents CMB_EventSecondObject_FirstEvent As AFTComboBox
+    Public WithEvents CMB_EventOperator_FirstEvent As AFTComboBox
     Public WithEvents LBL_EventParameter_FirstEvent As System.Windows.Forms.Label
     Public WithEvents LBL_EventValue_FirstEvent As System.Windows.Forms.Label
     Public WithEvents LBL_EventFirstObject_FirstEvent As System.Windows.Forms.Label
@@ -29,14 +29,14 @@ Partial Friend Class ValveForm
     ''' The second-event controls use the same names as the first-event set, with _SecondEvent in
     ''' place of _FirstEvent. Keep the two suffixes consistent so each pair stays matched.
     ''' </summary>
-    Public WithEvents CMB_EventOperator_SecondEvent As RENVEVIAComboBox
-    Public WithEvents CMB_EventSecondObject_SecondEvent As RENVEVIAComboBox
-    Public WithEvents CMB_EventSecondLocation_SecondEvent As RENVEVIAComboBox
-    Public WithEvents CMB_EventFirstObject_SecondEvent As RENVEVIAComboBox
-    Public WithEvents CMB_EventFirstLocation_SecondEvent As RENVEVIAComboBox
+    Public WithEvents CMB_EventOperator_SecondEvent As AFTComboBox
+    Public WithEvents CMB_EventSecondObject_SecondEvent As AFTComboBox
+    Public WithEvents CMB_EventSecondLocation_SecondEvent As AFTComboBox
+    Public WithEvents CMB_EventFirstObject_SecondEvent As AFTComboBox
+    Public WithEvents CMB_EventFirstLocation_SecondEvent As AFTComboBox
     Public WithEvents TXT_EventValue_SecondEvent As System.Windows.Forms.TextBox
-    Public WithEvents CMB_EventValueUnits_SecondEvent As RENVEVIAComboBox
-    Public WithEvents CMB_EventParameter_SecondEvent As RENVEVIAComboBox
+    Public WithEvents CMB_EventValueUnits_SecondEvent As AFTComboBox
+    Public WithEvents CMB_EventParameter_SecondEvent As AFTComboBox
     Public WithEvents LBL_Operator_SecondEvent As System.Windows.Forms.Label
     Public WithEvents LBL_EventSecondObject_SecondEvent As System.Windows.Forms.Label
     Public WithEvents LBL_EventFirstObject_SecondEvent As System.Windows.Forms.Label
@@ -85,5 +85,5 @@ Partial Friend Class ValveForm
     Public WithEvents BTN_ShowCVOpenPctGraph As System.Windows.Forms.Button
     Public WithEvents PIC_PctOpenButton As System.Windows.Forms.PictureBox
     Public WithEvents BTN_EditPctOpenGrid As System.Windows.Forms.Button
-    Public WithEvents CMB_AutofillGrid As RENVEVIAComboBox
+    Public WithEvents CMB_AutofillGrid As AFTComboBox
 End Class

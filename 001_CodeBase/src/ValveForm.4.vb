@@ -21,8 +21,8 @@ Partial Class ValveForm
     ''' Private, so only this class can reach this units box directly, unlike the controls exposed
     ''' through the interface properties.
     ''' </summary>
-    Private WithEvents CMB_MultiplierDiameterUnits As RENVEVIAComboBox
-    Public WithEvents CMB_AltLoss As RENVEVIAComboBox
+    Private WithEvents CMB_MultiplierDiameterUnits As AFTComboBox
+    Public WithEvents CMB_AltLoss As AFTComboBox
     Public WithEvents OPT_ValveSource_Darby3K As System.Windows.Forms.RadioButton
     Public WithEvents TXT_Loss3 As System.Windows.Forms.TextBox
     Public WithEvents LBL_Loss3 As System.Windows.Forms.Label
@@ -42,19 +42,19 @@ Partial Class ValveForm
     Public WithEvents BTN_DAAll As System.Windows.Forms.Button
     Public WithEvents BTN_DANone As System.Windows.Forms.Button
     Public WithEvents BTN_DAManager As System.Windows.Forms.Button
-    Public WithEvents LST_DesignAlerts As RENVEVIACheckedListBox
+    Public WithEvents LST_DesignAlerts As AFTCheckedListBox
 
     ''' <summary>
     ''' These interface members return this form's own control instance rather than a copy, so
     ''' shared junction code that changes items or selection changes what the user sees on this
     ''' form.
     ''' </summary>
-    Public ReadOnly Property cCMB_CustomList() As RENVEVIAComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_CustomList
+    Public ReadOnly Property cCMB_CustomList() As AFTComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_CustomList
         Get
             Return CMB_CustomList
         End Get
     End Property
-    Public ReadOnly Property cCMB_Name() As RENVEVIAComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_Name
+    Public ReadOnly Property cCMB_Name() As AFTComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_Name
         Get
             Return CMB_Name
         End Get
@@ -126,17 +126,17 @@ Partial Class ValveForm
             Return Me.CHK_ElevationSame
         End Get
     End Property
-    Public ReadOnly Property cCMB_ElevationUnits() As RENVEVIAComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_ElevationUnits
+    Public ReadOnly Property cCMB_ElevationUnits() As AFTComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_ElevationUnits
         Get
             Return Me.CMB_ElevationUnits
         End Get
     End Property
-    Public ReadOnly Property cCMB_IconSize() As RENVEVIAComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_IconSize
+    Public ReadOnly Property cCMB_IconSize() As AFTComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_IconSize
         Get
             Return Me.CMB_IconSize
         End Get
     End Property
-    Public ReadOnly Property cCMB_InitialPressureUnits() As RENVEVIAComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_InitialPressureUnits
+    Public ReadOnly Property cCMB_InitialPressureUnits() As AFTComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_InitialPressureUnits
         Get
             Return Me.CMB_InitialPressureUnits
         End Get

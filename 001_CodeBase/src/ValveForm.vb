@@ -29,8 +29,8 @@ Partial Friend Class ValveForm
     Friend WithEvents OPT_FixedLoss As System.Windows.Forms.RadioButton
     Friend WithEvents CHK_RedPortLoss As System.Windows.Forms.CheckBox
     Friend WithEvents FRM_RedPortLoss As System.Windows.Forms.GroupBox
-    Friend WithEvents CMB_RedPortUnits As RENVEVIAComboBox
-    Friend WithEvents CMB_RedPortType As RENVEVIAComboBox
+    Friend WithEvents CMB_RedPortUnits As AFTComboBox
+    Friend WithEvents CMB_RedPortType As AFTComboBox
     Friend WithEvents LBL_RedPortType As System.Windows.Forms.Label
     Friend WithEvents LBL_OutletAngle As System.Windows.Forms.Label
     Friend WithEvents LBL_InletAngle As System.Windows.Forms.Label

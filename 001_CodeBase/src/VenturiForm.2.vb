@@ -15,7 +15,7 @@ Partial Friend Class VenturiForm
 	'=========================================================
 
 #Region "Windows Form Designer generated code "
-    Public WithEvents LST_DesignAlerts As RENVEVIACheckedListBox
+    Public WithEvents LST_DesignAlerts As AFTCheckedListBox
 #End Region 
 
     Private Sub ArrangeForm()
@@ -80,7 +80,7 @@ Partial Friend Class VenturiForm
         ' This sets one tab stop at 50 for the columns of the cost list.
         Dim tabs(0) As Integer
         tabs(0) = 50
-        SetTabStopsInRENVEVIAListBox(LST_CostsInfo, tabs)
+        SetTabStopsInAFTListBox(LST_CostsInfo, tabs)
 
         ' The form opens on the loss-model tab.
         TAB_Specs.SelectedTab = TAB_LossModel
@@ -118,7 +118,7 @@ Partial Friend Class VenturiForm
             On Error Resume Next
         End If
 
-        Dim AConstraint As RENVEVIAListItem
+        Dim AConstraint As AFTListItem
         With FormJctObj.JVenturi
             ' The constraint list is cleared and rebuilt only when automated sizing is in use.
             ' Otherwise the object keeps the constraints it already had.
@@ -231,11 +231,11 @@ Partial Friend Class VenturiForm
         ' SaveList(2).
         Dim Idx As Integer
         With LST_Constraints
-            For Idx = 0 To .RENVEVIAList.Count - 1
+            For Idx = 0 To .AFTList.Count - 1
                 If .GetItemChecked(Idx) Then
                     ListCount = ListCount + 1
                     ReDim Preserve SaveList(ListCount)
-                    SaveList(ListCount) = LST_Constraints.RENVEVIAList(Idx).Name
+                    SaveList(ListCount) = LST_Constraints.AFTList(Idx).Name
                 End If
             Next Idx
         End With
@@ -243,9 +243,9 @@ Partial Friend Class VenturiForm
         JctConstraints.LoadConstraintList(LST_Constraints, FormJctObj.JctType)
         ' The select all, none and invert buttons are enabled only when the rebuilt list has at
         ' least one item.
-        BTN_SelectConstraint_All.Enabled = (LST_Constraints.RENVEVIAList.Count > 0)
-        BTN_SelectConstraint_None.Enabled = (LST_Constraints.RENVEVIAList.Count > 0)
-        BTN_SelectConstraint_Invert.Enabled = (LST_Constraints.RENVEVIAList.Count > 0)
+        BTN_SelectConstraint_All.Enabled = (LST_Constraints.AFTList.Count > 0)
+        BTN_SelectConstraint_None.Enabled = (LST_Constraints.AFTList.Count > 0)
+        BTN_SelectConstraint_Invert.Enabled = (LST_Constraints.AFTList.Count > 0)
 
         ' Saved names that no longer appear in the rebuilt list are dropped silently, and only
         ' names still present get checked again.
@@ -315,13 +315,13 @@ Partial Friend Class VenturiForm
     End Sub
 
 #Region "Interface Declarations"
-    Public ReadOnly Property cCMB_CustomList() As RENVEVIAComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_CustomList
+    Public ReadOnly Property cCMB_CustomList() As AFTComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_CustomList
         Get
             cCMB_CustomList = CMB_CustomList
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_Name() As RENVEVIAComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_Name
+    Public ReadOnly Property cCMB_Name() As AFTComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_Name
         Get
             cCMB_Name = CMB_Name
         End Get
@@ -384,25 +384,25 @@ Partial Friend Class VenturiForm
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_ElevationUnits() As RENVEVIAComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_ElevationUnits
+    Public ReadOnly Property cCMB_ElevationUnits() As AFTComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_ElevationUnits
         Get
             cCMB_ElevationUnits = CMB_ElevationUnits
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_IconSize() As RENVEVIAComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_IconSize
+    Public ReadOnly Property cCMB_IconSize() As AFTComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_IconSize
         Get
             cCMB_IconSize = CMB_IconSize
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_InitialPressureUnits() As RENVEVIAComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_InitialPressureUnits
+    Public ReadOnly Property cCMB_InitialPressureUnits() As AFTComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_InitialPressureUnits
         Get
             cCMB_InitialPressureUnits = CMB_InitialPressureUnits
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_InitialTemperatureUnits() As RENVEVIAComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_InitialTemperatureUnits
+    Public ReadOnly Property cCMB_InitialTemperatureUnits() As AFTComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_InitialTemperatureUnits
         Get
             cCMB_InitialTemperatureUnits = CMB_InitialTemperatureUnits
         End Get
@@ -524,7 +524,7 @@ Partial Friend Class VenturiForm
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_BaseAreaType() As RENVEVIAComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_BaseAreaType
+    Public ReadOnly Property cCMB_BaseAreaType() As AFTComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_BaseAreaType
         Get
             cCMB_BaseAreaType = CMB_BaseAreaType
         End Get
@@ -536,7 +536,7 @@ Partial Friend Class VenturiForm
         End Get
     End Property
 
-    Public ReadOnly Property cCMB_UserBaseAreaUnits() As RENVEVIAComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_UserBaseAreaUnits
+    Public ReadOnly Property cCMB_UserBaseAreaUnits() As AFTComboBox Implements JUNCTION.iCommonJunctionForm.cCMB_UserBaseAreaUnits
         Get
             cCMB_UserBaseAreaUnits = CMB_UserBaseAreaUnits
         End Get
@@ -635,11 +635,11 @@ Partial Friend Class VenturiForm
         End Get
     End Property
 
-    Public Property cCMB_MultiplierDiameterUnits() As RENVEVIAComboBox Implements JUNCTION.iSpecWinOptimization.cCMB_MultiplierDiameterUnits
+    Public Property cCMB_MultiplierDiameterUnits() As AFTComboBox Implements JUNCTION.iSpecWinOptimization.cCMB_MultiplierDiameterUnits
         Get
             cCMB_MultiplierDiameterUnits = CMB_MultiplierDiameterUnits
         End Get
-        Set(ByVal value As RENVEVIAComboBox)
+        Set(ByVal value As AFTComboBox)
             CMB_MultiplierDiameterUnits = value
         End Set
     End Property

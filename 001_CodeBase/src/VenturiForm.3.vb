@@ -171,7 +171,7 @@ Partial Friend Class VenturiForm
             If Not IsNumeric(MyGrid.EditText) Then
                 ErrMess = "Only real numbers are allowed."
                 ErrMess = ErrMess & " Please enter a new value."
-                MsgBox(ErrMess, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+                MsgBox(ErrMess, MsgBoxStyle.Exclamation, AFTAppName)
                 eventArgs.Cancel = True
                 Exit Sub
             Else
@@ -245,7 +245,7 @@ Partial Friend Class VenturiForm
                 If Not IsNumeric(.EditText) Then
                     ErrMess = "Only real numbers are allowed for constants."
                     ErrMess = ErrMess & " Please enter a new constant."
-                    MsgBox(ErrMess, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+                    MsgBox(ErrMess, MsgBoxStyle.Exclamation, AFTAppName)
                     eventArgs.Cancel = True
                     Exit Sub
                 End If
@@ -272,7 +272,7 @@ Partial Friend Class VenturiForm
 
         With LST_Undefined
             ' Any selection in this list is undone as soon as it is made while it has items.
-            If .RENVEVIAList.Count > 0 Then .SelectedIndex = -1
+            If .AFTList.Count > 0 Then .SelectedIndex = -1
         End With
 
     End Sub
@@ -524,7 +524,7 @@ Partial Friend Class VenturiForm
         'Load junction data based on the selected custom type 
         If SelectValue > 0 Then
             LoadDataFromCustomObj(SelectValue)
-        Else : MsgBox("Could not find specified custom junction type in user database.", MsgBoxStyle.Information, RENVEVIAAppName)
+        Else : MsgBox("Could not find specified custom junction type in user database.", MsgBoxStyle.Information, AFTAppName)
             LoadFlag = False
             Exit Sub
         End If

@@ -51,7 +51,7 @@ Partial Friend Class VenturiForm
 		
 		
 ErrHandler: 
-		MsgBox(ErrorMessage, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+		MsgBox(ErrorMessage, MsgBoxStyle.Exclamation, AFTAppName)
 		TXT_FlowArea.Text = ""
 		' Clearing CloseFormFlag makes DataOnCloseOK, which reads the flag after its checks,
 		' report the data as bad.
@@ -82,11 +82,11 @@ ErrHandler:
 		' The parent entry must match both its text and index 0, so a junction listed elsewhere
 		' under that text is copied as an ordinary junction.
 		If ListStr = "Parent Junction Data" And (CMB_SameAs.SelectedIndex = 0) Then
-			OtherJctIndex = CMB_SameAs.RENVEVIAListSelectedValue
+			OtherJctIndex = CMB_SameAs.AFTListSelectedValue
 			Call CopyOtherJct(OtherJctIndex, 0, True)
 			
 		Else 
-			OtherJctIndex = CMB_SameAs.RENVEVIAListSelectedValue
+			OtherJctIndex = CMB_SameAs.AFTListSelectedValue
 			OtherJctTag = JctObj(OtherJctIndex).Number
 			
 			' Copying a junction onto itself is skipped.
@@ -381,7 +381,7 @@ ErrHandler:
 					LBL_AreaRatioUpstream.BackColor = BackColor
 				End If
 				
-				BaseAreaTypeIndex = CMB_BaseAreaType.RENVEVIAListSelectedValue
+				BaseAreaTypeIndex = CMB_BaseAreaType.AFTListSelectedValue
 				If BaseAreaTypeIndex = 2 Or BaseAreaTypeIndex = 3 Then
 					TXT_UserBaseArea.BackColor = BackColor
 				End If
@@ -596,7 +596,7 @@ ErrHandler:
 		End With
 		
 		'-- Base Area
-		CMB_BaseAreaType.SelectedIndex = CMB_BaseAreaType.RENVEVIAListGetIndex(LocalJVenturi.BaseAreaType)
+		CMB_BaseAreaType.SelectedIndex = CMB_BaseAreaType.AFTListGetIndex(LocalJVenturi.BaseAreaType)
 		' Only base area types 2 and up carry a user value. This matches the highlighting of
 		' TXT_UserBaseArea for types 2 and 3.
 		If LocalJVenturi.BaseAreaType >= 2 Then
@@ -624,9 +624,9 @@ ErrHandler:
 				If ListStartIndex >= 0 Then LST_Constraints.SetItemChecked(ListStartIndex, True)
 			Next 
 			
-			BTN_SelectConstraint_All.Enabled = LST_Constraints.RENVEVIAList.Count > 0
-			BTN_SelectConstraint_None.Enabled = LST_Constraints.RENVEVIAList.Count > 0
-			BTN_SelectConstraint_Invert.Enabled = LST_Constraints.RENVEVIAList.Count > 0
+			BTN_SelectConstraint_All.Enabled = LST_Constraints.AFTList.Count > 0
+			BTN_SelectConstraint_None.Enabled = LST_Constraints.AFTList.Count > 0
+			BTN_SelectConstraint_Invert.Enabled = LST_Constraints.AFTList.Count > 0
 			
 		End If
 		

@@ -2,23 +2,23 @@ Partial Class VenturiForm
     Inherits System.Windows.Forms.Form
 
     Public WithEvents FRM_Pipes As System.Windows.Forms.GroupBox
-    Public WithEvents CMB_SameAs As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_SameAs As CodeBase.AFTComboBox
     Public WithEvents BTN_Jump As System.Windows.Forms.Button
-    Public WithEvents CMB_Name As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_Name As CodeBase.AFTComboBox
     Public WithEvents BTN_OK As System.Windows.Forms.Button
     Public WithEvents BTN_Cancel As System.Windows.Forms.Button
     Public WithEvents BTN_Help As System.Windows.Forms.Button
     Public WithEvents TXT_JctNumber As System.Windows.Forms.TextBox
-    Public WithEvents CMB_CustomList As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_CustomList As CodeBase.AFTComboBox
     Public WithEvents TXT_RestrictedArea As System.Windows.Forms.TextBox
-    Public WithEvents CMB_RestrictedAreaUnits As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_RestrictedAreaUnits As CodeBase.AFTComboBox
     Public WithEvents FRM_RestrictedArea As System.Windows.Forms.GroupBox
-    Public WithEvents CMB_UserBaseAreaUnits As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_UserBaseAreaUnits As CodeBase.AFTComboBox
     Public WithEvents TXT_UserBaseArea As System.Windows.Forms.TextBox
-    Public WithEvents CMB_BaseAreaType As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_BaseAreaType As CodeBase.AFTComboBox
     Public WithEvents FRM_BaseAreaType As System.Windows.Forms.GroupBox
     Public WithEvents TXT_FlowArea As System.Windows.Forms.TextBox
-    Public WithEvents CMB_FlowAreaUnits As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_FlowAreaUnits As CodeBase.AFTComboBox
     Public WithEvents LBL_AreaRatioUpstream As System.Windows.Forms.Label
     Public WithEvents LBL_AreaRatioUpstreamHeader As System.Windows.Forms.Label
     Public WithEvents LBL_FlowArea As System.Windows.Forms.Label
@@ -34,7 +34,7 @@ Partial Class VenturiForm
     Public WithEvents BTN_EditLossGrid As System.Windows.Forms.Button
     Public WithEvents GRD_LossMultiplier As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
     Public WithEvents PIC_ButtonImage As System.Windows.Forms.PictureBox
-    Public WithEvents CMB_MultiplierDiameterUnits As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_MultiplierDiameterUnits As CodeBase.AFTComboBox
     Public WithEvents TXT_Check As System.Windows.Forms.TextBox
     Public WithEvents BTN_ScaleMultiplier As System.Windows.Forms.Button
     Public WithEvents BTN_GetNominalID As System.Windows.Forms.Button
@@ -54,6 +54,6 @@ Partial Class VenturiForm
     Public WithEvents CHK_DisplayNumber As System.Windows.Forms.CheckBox
     Public WithEvents FRM_Display As System.Windows.Forms.GroupBox
     Public WithEvents TXT_InitialPressure As System.Windows.Forms.TextBox
-    Public WithEvents CMB_InitialPressureUnits As CodeBase.RENVEVIAComboBox
+    Public WithEvents CMB_InitialPressureUnits As CodeBase.AFTComboBox
     Public WithEvents OPT_InitialPressure_Pressure As System.Windows.Forms.RadioButton
 End Class

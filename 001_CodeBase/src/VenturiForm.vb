@@ -67,7 +67,7 @@ Partial Friend Class VenturiForm
     Public ToolTip1 As System.Windows.Forms.ToolTip
     Public WithEvents TIM_ButtonFlash As Timer
     Public WithEvents TXT_Elevation As TextBox
-    Public WithEvents CMB_ElevationUnits As RENVEVIAComboBox
+    Public WithEvents CMB_ElevationUnits As AFTComboBox
     Public WithEvents TXT_ElevationOut As TextBox
     Public WithEvents CHK_ElevationSame As CheckBox
     Public WithEvents LBL_ElevationIn As Label

@@ -46,7 +46,7 @@ Partial Friend Class VisualForm
     Public CurrentTime As Single 'Current time, not timestep
     Private SliderSetupActive As Boolean 'Time slider set value executing
     Private SelectedGoObject As Northwoods.Go.GoObject
-    Private TempJunctions As New List(Of AFTDiagramJunction)
+    Private TempJunctions As New List(Of RENVEVIADiagramJunction)
     Private GoCurrentAnnotation As AFTDiagramAnnotation
 #End Region
 
@@ -423,7 +423,7 @@ Partial Friend Class VisualForm
             DiagramVR.Tool = DiagramVR.DefaultTool
         Else
             Try
-                For Each jct As AFTDiagramJunction In TempJunctions
+                For Each jct As RENVEVIADiagramJunction In TempJunctions
                     jct.AFTPaintSelected = False
                 Next
             Catch ex As Exception
@@ -505,7 +505,7 @@ Partial Friend Class VisualForm
 
                 ' A pipe or junction picked on mouse down never stays selected once the mouse is
                 ' released.
-                Case (TypeOf SelectedGoObject Is AFTDiagramJunction), (TypeOf SelectedGoObject Is AFTDiagramPipe)
+                Case (TypeOf SelectedGoObject Is RENVEVIADiagramJunction), (TypeOf SelectedGoObject Is AFTDiagramPipe)
                     DiagramVR.Selection.Clear()
             End Select
 
@@ -576,8 +576,8 @@ Partial Friend Class VisualForm
                                     End If
                                 Case TypeOf fo Is AFTDiagramImage, TypeOf fo Is AFTDiagramAnnotation, TypeOf fo Is AFTDiagramPipe, TypeOf fo Is AFTDiagramAnnotationLine
                                     GoParent = fo
-                                Case TypeOf fo Is AFTDiagramJunction
-                                    GoParent = CType(fo, AFTDiagramJunction).Image
+                                Case TypeOf fo Is RENVEVIADiagramJunction
+                                    GoParent = CType(fo, RENVEVIADiagramJunction).Image
                                 Case Else
                                     fo.InvalidateViews()
                             End Select
@@ -675,7 +675,7 @@ Partial Friend Class VisualForm
     Private Sub DiagramVR_ObjectDoubleClicked(ByVal sender As System.Object, ByVal e As Northwoods.Go.GoObjectEventArgs) Handles DiagramVR.ObjectDoubleClicked
         Dim anno As AFTDiagramAnnotation
         Select Case True
-            Case TypeOf e.GoObject.ParentNode Is AFTDiagramJunction, TypeOf e.GoObject.ParentNode Is AFTDiagramLabel
+            Case TypeOf e.GoObject.ParentNode Is RENVEVIADiagramJunction, TypeOf e.GoObject.ParentNode Is AFTDiagramLabel
             Case TypeOf e.GoObject.ParentNode Is AFTDiagramImage
             Case TypeOf e.GoObject.ParentNode Is AFTDiagramPipe
             Case TypeOf e.GoObject.ParentNode Is AFTDiagramAnnotation

@@ -5,7 +5,7 @@ Partial Friend Class VisualOptionsForm
 
     Public WithEvents LBL_InOutDescription_DisplayParameters As System.Windows.Forms.Label
     Public WithEvents TAB_Output As C1.Win.C1Command.C1DockingTab
-    Public WithEvents ComboBoxNumberofConditions As RENVEVIAComboBox
+    Public WithEvents ComboBoxNumberofConditions As AFTComboBox
     Public WithEvents LabelNumberofConditions As System.Windows.Forms.Label
     Public WithEvents ButtonGenerateColorMap As System.Windows.Forms.Button
     Public WithEvents LabelHeaderColorMapMax As System.Windows.Forms.Label
@@ -98,7 +98,7 @@ Partial Friend Class VisualOptionsForm
         ' All eight entries carry the same item value 1, so that value does not tell the digit
         ' counts apart.
         For Count = 1 To 8
-            CMB_Digits.RENVEVIAListAdd(ToSTR(Count), 1)
+            CMB_Digits.AFTListAdd(ToSTR(Count), 1)
         Next Count
     End Sub
     Private Sub Load_TextOptions()
@@ -110,23 +110,23 @@ Partial Friend Class VisualOptionsForm
         ' linked-pipe entries shift the positions of the entries after them while their ids stay
         ' the same.
         With LST_TextOptions
-            .RENVEVIAListAdd("Show Analysis Title", 0)
-            .RENVEVIAListAdd("Show Input Filename", 1)
-            .RENVEVIAListAdd("Show Scenario Name", 4)
-            .RENVEVIAListAdd("Show Units in Legend", 3)
+            .AFTListAdd("Show Analysis Title", 0)
+            .AFTListAdd("Show Input Filename", 1)
+            .AFTListAdd("Show Scenario Name", 4)
+            .AFTListAdd("Show Units in Legend", 3)
             If WorkspacePref.ShowGrid Then
-                .RENVEVIAListAdd("Show Grid", 5)
+                .AFTListAdd("Show Grid", 5)
             End If
             If FORMWorkspace.BackgroundPictureExists Then
-                .RENVEVIAListAdd("Show Background Picture", 6)
+                .AFTListAdd("Show Background Picture", 6)
             End If
-            .RENVEVIAListAdd("Show Closed Symbols", 7)
-            .RENVEVIAListAdd("Use Closed Object Style", 8)
+            .AFTListAdd("Show Closed Symbols", 7)
+            .AFTListAdd("Use Closed Object Style", 8)
             If (FORMMDI.AnalysisType = analysisTypeEnum.analysisTypeTransientXTS) And XTSEnabled Then
-                .RENVEVIAListAdd("Show Time for Displayed Results", 9)
+                .AFTListAdd("Show Time for Displayed Results", 9)
             End If
             If IsAutomatedSizingUsedAny() Then
-                .RENVEVIAListAdd("Show Linked Pipes in Color", 10)
+                .AFTListAdd("Show Linked Pipes in Color", 10)
             End If
         End With
 
@@ -305,7 +305,7 @@ Partial Friend Class VisualOptionsForm
         CMB_Parameter.BindEnd()
 
         CMB_Parameter.SelectedIndex = -1
-        CMB_Parameter.RENVEVIAListSetSelectedItem(0, True)
+        CMB_Parameter.AFTListSetSelectedItem(0, True)
 
     End Sub
     Private Sub SetColorMapGridHeading()
@@ -350,7 +350,7 @@ Partial Friend Class VisualOptionsForm
 
 
         With CMB_Parameter
-            .RENVEVIAListAdd(PipeOutputParams(OutputConst).OutputCtrlName, OutputConst)
+            .AFTListAdd(PipeOutputParams(OutputConst).OutputCtrlName, OutputConst)
         End With
     End Sub
     Private Sub SetupColorMapGrid()

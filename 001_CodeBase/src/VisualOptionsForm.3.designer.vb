@@ -21,8 +21,8 @@ Partial Class VisualOptionsForm
     Public WithEvents FRM_Parameters As System.Windows.Forms.GroupBox
     Public WithEvents CHK_Absolute As System.Windows.Forms.CheckBox
     Public WithEvents BTN_SetColors As System.Windows.Forms.Button
-    Public WithEvents CMB_Units As RENVEVIAComboBox
-    Public WithEvents CMB_Parameter As RENVEVIAComboBox
+    Public WithEvents CMB_Units As AFTComboBox
+    Public WithEvents CMB_Parameter As AFTComboBox
     Public WithEvents BTN_AddColor As System.Windows.Forms.Button
     Public WithEvents FRM_ColorValue As System.Windows.Forms.GroupBox
     Public WithEvents OPT_Operation_GreaterThan As System.Windows.Forms.RadioButton

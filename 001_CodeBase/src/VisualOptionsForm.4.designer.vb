@@ -1,7 +1,7 @@
 Partial Class VisualOptionsForm
     Inherits System.Windows.Forms.Form
 
-    Public WithEvents LST_ShowJcts As RENVEVIAListBox
+    Public WithEvents LST_ShowJcts As AFTListBox
     Public WithEvents CHK_Object_Junction As System.Windows.Forms.CheckBox
     Public WithEvents CHK_Number_Junction As System.Windows.Forms.CheckBox
     Public WithEvents CHK_Name_Junction As System.Windows.Forms.CheckBox
@@ -16,7 +16,7 @@ Partial Class VisualOptionsForm
     Public WithEvents BTN_SelectPipes_Invert As System.Windows.Forms.Button
     Public WithEvents BTN_SelectPipes_Workspace As System.Windows.Forms.Button
     Public WithEvents BTN_WorkSpcPipe As System.Windows.Forms.Button
-    Public WithEvents LST_ShowPipes As RENVEVIAListBox
+    Public WithEvents LST_ShowPipes As AFTListBox
     Public WithEvents CHK_Data_Pipe As System.Windows.Forms.CheckBox
     Public WithEvents CHK_Name_Pipe As System.Windows.Forms.CheckBox
     Public WithEvents CHK_Number_Pipe As System.Windows.Forms.CheckBox
@@ -25,7 +25,7 @@ Partial Class VisualOptionsForm
     Public WithEvents TAB_GeneralDisplay As C1.Win.C1Command.C1DockingTabPage
     Public WithEvents _FRM_TabFolder_1 As System.Windows.Forms.Panel
     Public WithEvents FRM_TextOptions As System.Windows.Forms.GroupBox
-    Public WithEvents LST_TextOptions As RENVEVIACheckedListBox
+    Public WithEvents LST_TextOptions As AFTCheckedListBox
     Public WithEvents FRM_Font As System.Windows.Forms.GroupBox
     Public WithEvents BTN_Fonts_Data As System.Windows.Forms.Button
     Public WithEvents BTN_Fonts_Title As System.Windows.Forms.Button
@@ -37,7 +37,7 @@ Partial Class VisualOptionsForm
     Public WithEvents LBL_TitleFontCaption As System.Windows.Forms.Label
     Public WithEvents LBL_TextFontCaption As System.Windows.Forms.Label
     Public WithEvents FRM_NumberFormat As System.Windows.Forms.GroupBox
-    Public WithEvents CMB_Digits As RENVEVIAComboBox
+    Public WithEvents CMB_Digits As AFTComboBox
     Public WithEvents LBL_Digits As System.Windows.Forms.Label
     Public WithEvents LBL_InOutDescription_GeneralDisplay As System.Windows.Forms.Label
     Public WithEvents TAB_DisplayParameters As C1.Win.C1Command.C1DockingTabPage
@@ -49,12 +49,12 @@ Partial Class VisualOptionsForm
     Public WithEvents BTN_SelectJctParameters_None As System.Windows.Forms.Button
     Public WithEvents BTN_SelectJctParameters_All As System.Windows.Forms.Button
     Public WithEvents BTN_SelectJctParameters_Invert As System.Windows.Forms.Button
-    Public WithEvents LST_JctResults As RENVEVIACheckedListBox
+    Public WithEvents LST_JctResults As AFTCheckedListBox
     Public WithEvents FRM_PipeResults As System.Windows.Forms.GroupBox
     Public WithEvents BTN_SelectPipeParameters_None As System.Windows.Forms.Button
     Public WithEvents BTN_SelectPipeParameters_All As System.Windows.Forms.Button
     Public WithEvents BTN_SelectPipeParameters_Invert As System.Windows.Forms.Button
-    Public WithEvents LST_PipeResults As RENVEVIACheckedListBox
+    Public WithEvents LST_PipeResults As AFTCheckedListBox
     Public WithEvents FRM_FilterParams As System.Windows.Forms.GroupBox
     Public WithEvents OPT_FilterParams_OutputControl As System.Windows.Forms.RadioButton
     Public WithEvents OPT_FilterParams_AllAvailable As System.Windows.Forms.RadioButton

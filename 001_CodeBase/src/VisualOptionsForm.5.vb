@@ -13,8 +13,8 @@ Partial Friend Class VisualOptionsForm
 	Private Sub LoadPipeSettings(ByRef ResetToWorkspace As Integer)
 		Dim j As Integer
 		Dim PipeName As String
-		For j = 0 To LST_ShowPipes.RENVEVIAList.Count - 1
-			Dim i As Integer = LST_ShowPipes.RENVEVIAList(j).Value
+		For j = 0 To LST_ShowPipes.AFTList.Count - 1
+			Dim i As Integer = LST_ShowPipes.AFTList(j).Value
 			PipeName = ToSTR(PipeObj(i).Number) & " " & PipeObj(i).Name
 
 			Dim RxN As Integer
@@ -26,7 +26,7 @@ Partial Friend Class VisualOptionsForm
 					RxN = 0
 					Call PutBit(1, 4, RxN)
 				Else
-					RxN = GetShowValue((LST_ShowPipes.RENVEVIAList(j).Name))
+					RxN = GetShowValue((LST_ShowPipes.AFTList(j).Name))
 					If GetBit(4, RxN) = 1 Then
 						RxN = 0
 						Call PutBit(1, 4, RxN)
@@ -76,8 +76,8 @@ Partial Friend Class VisualOptionsForm
 			Else
 				NewText = NewText & "."
 			End If
-			LST_ShowPipes.RENVEVIAList(j).Name = NewText & " " & PipeName
-			LST_ShowPipes.RENVEVIAList.ResetItem(j)
+			LST_ShowPipes.AFTList(j).Name = NewText & " " & PipeName
+			LST_ShowPipes.AFTList.ResetItem(j)
 		Next
 		' The pipe check boxes are refreshed only after every name has been rewritten.
 		SetCheckBoxes(LST_ShowPipes, 0)
@@ -230,12 +230,12 @@ Partial Friend Class VisualOptionsForm
             If OPT_InputOutput_Input.Checked Then
                 ' Input lists and the all-available filter hold parameter IDs directly. Other
                 ' output filters hold a position in DisplayOrderJct that maps to the ID.
-                OutputIndex = LST_JctResults.RENVEVIAListSelectedValue
+                OutputIndex = LST_JctResults.AFTListSelectedValue
             ElseIf OPT_InputOutput_Output.Checked Then
                 If OPT_FilterParams_AllAvailable.Checked Then
-                    OutputIndex = LST_JctResults.RENVEVIAListSelectedValue
+                    OutputIndex = LST_JctResults.AFTListSelectedValue
                 Else
-                    i = LST_JctResults.RENVEVIAListSelectedValue
+                    i = LST_JctResults.AFTListSelectedValue
                     OutputIndex = COMPDATA.OutputData.DisplayOrderJct(i).ParamID
                 End If
             ElseIf OPT_InputOutput_TransientOutput.Checked Then
@@ -261,12 +261,12 @@ Partial Friend Class VisualOptionsForm
             If OPT_InputOutput_Input.Checked Then
                 ' This uses the same mapping as the junction list, with DisplayOrderPipe in place
                 ' of DisplayOrderJct.
-                OutputIndex = LST_PipeResults.RENVEVIAListSelectedValue
+                OutputIndex = LST_PipeResults.AFTListSelectedValue
             ElseIf OPT_InputOutput_Output.Checked Then
                 If OPT_FilterParams_AllAvailable.Checked Then
-                    OutputIndex = LST_PipeResults.RENVEVIAListSelectedValue
+                    OutputIndex = LST_PipeResults.AFTListSelectedValue
                 Else
-                    i = LST_PipeResults.RENVEVIAListSelectedValue
+                    i = LST_PipeResults.AFTListSelectedValue
                     OutputIndex = COMPDATA.OutputData.DisplayOrderPipe(i).ParamID
                 End If
             ElseIf OPT_InputOutput_TransientOutput.Checked Then
@@ -346,7 +346,7 @@ Partial Friend Class VisualOptionsForm
 	''' Index 0 drives the pipe boxes and 1 the junction boxes. CheckedByUser is False only while
 	''' the boxes are being set here.
 	''' </summary>
-	Private Sub SetCheckBoxes(ByRef ShowList As RENVEVIAListBox, ByRef Index As Integer)
+	Private Sub SetCheckBoxes(ByRef ShowList As AFTListBox, ByRef Index As Integer)
         Dim RxN As Integer
         Dim Rxx As String
 
@@ -359,7 +359,7 @@ Partial Friend Class VisualOptionsForm
                 CHK_Data_Pipe.CheckState = System.Windows.Forms.CheckState.Unchecked
 
                 RxN = -1
-                Dim li As RENVEVIAListItem
+                Dim li As AFTListItem
                 ' Each name starts with four one-character flags, each followed by a space, in the
                 ' order object, number, name, data, as LoadPipeSettings writes them. Each step
                 ' drops two characters to reach the next flag. An empty selection leaves all four
@@ -436,7 +436,7 @@ Partial Friend Class VisualOptionsForm
                 CHK_Data_Junction.CheckState = System.Windows.Forms.CheckState.Unchecked
 
                 RxN = -1
-                Dim li2 As RENVEVIAListItem
+                Dim li2 As AFTListItem
                 For Each li2 In ShowList.SelectedItems
                     Rxx = li2.Name
 
@@ -502,19 +502,19 @@ Partial Friend Class VisualOptionsForm
 
 	Private Sub LoadVisualControlOptions()
         ' Items are found by their RENVEVIA key rather than their position; key 2 is not set here.
-        LST_TextOptions.SetItemChecked(LST_TextOptions.RENVEVIAListGetIndex(0), VisualOutput.ShowTitle)
-        LST_TextOptions.SetItemChecked(LST_TextOptions.RENVEVIAListGetIndex(1), VisualOutput.ShowFilename)
-        LST_TextOptions.SetItemChecked(LST_TextOptions.RENVEVIAListGetIndex(4), VisualOutput.ShowScenarioName)
-        LST_TextOptions.SetItemChecked(LST_TextOptions.RENVEVIAListGetIndex(3), VisualOutput.ShowUnits)
+        LST_TextOptions.SetItemChecked(LST_TextOptions.AFTListGetIndex(0), VisualOutput.ShowTitle)
+        LST_TextOptions.SetItemChecked(LST_TextOptions.AFTListGetIndex(1), VisualOutput.ShowFilename)
+        LST_TextOptions.SetItemChecked(LST_TextOptions.AFTListGetIndex(4), VisualOutput.ShowScenarioName)
+        LST_TextOptions.SetItemChecked(LST_TextOptions.AFTListGetIndex(3), VisualOutput.ShowUnits)
         ' Grid, background picture, time and linked-pipe items are set only when the workspace
         ' grid is on, a picture exists, XTS transient analysis is active or automated sizing is
         ' used. Otherwise their check state is left as it is.
-        If WorkspacePref.ShowGrid Then LST_TextOptions.SetItemChecked(LST_TextOptions.RENVEVIAListGetIndex(5), VisualOutput.ShowGrid)
-        If FORMWorkspace.BackgroundPictureExists Then LST_TextOptions.SetItemChecked(LST_TextOptions.RENVEVIAListGetIndex(6), VisualOutput.ShowBackgroundPicture)
-        LST_TextOptions.SetItemChecked(LST_TextOptions.RENVEVIAListGetIndex(7), VisualOutput.UseClosedSymbols)
-        LST_TextOptions.SetItemChecked(LST_TextOptions.RENVEVIAListGetIndex(8), VisualOutput.UseClosedStyle)
-        If XTSEnabled And FORMMDI.AnalysisType = analysisTypeEnum.analysisTypeTransientXTS Then LST_TextOptions.SetItemChecked(LST_TextOptions.RENVEVIAListGetIndex(9), VisualOutput.ShowTime)
-        If IsAutomatedSizingUsedAny() Then LST_TextOptions.SetItemChecked(LST_TextOptions.RENVEVIAListGetIndex(10), VisualOutput.VRShowLinkedPipes)
+        If WorkspacePref.ShowGrid Then LST_TextOptions.SetItemChecked(LST_TextOptions.AFTListGetIndex(5), VisualOutput.ShowGrid)
+        If FORMWorkspace.BackgroundPictureExists Then LST_TextOptions.SetItemChecked(LST_TextOptions.AFTListGetIndex(6), VisualOutput.ShowBackgroundPicture)
+        LST_TextOptions.SetItemChecked(LST_TextOptions.AFTListGetIndex(7), VisualOutput.UseClosedSymbols)
+        LST_TextOptions.SetItemChecked(LST_TextOptions.AFTListGetIndex(8), VisualOutput.UseClosedStyle)
+        If XTSEnabled And FORMMDI.AnalysisType = analysisTypeEnum.analysisTypeTransientXTS Then LST_TextOptions.SetItemChecked(LST_TextOptions.AFTListGetIndex(9), VisualOutput.ShowTime)
+        If IsAutomatedSizingUsedAny() Then LST_TextOptions.SetItemChecked(LST_TextOptions.AFTListGetIndex(10), VisualOutput.VRShowLinkedPipes)
 
         ' The digits entry is found by matching its text.
         CMB_Digits.SelectedIndex = Find_ComboBox_ListIndex(CMB_Digits, ToSTR(VisualOutput.Digits), False, False)
@@ -538,10 +538,10 @@ Partial Friend Class VisualOptionsForm
         Dim SelectedFilter As Integer = GetOption(FRM_FilterParams, -1)
 
         Dim j As Integer
-        For j = 0 To LST_PipeResults.RENVEVIAList.Count - 1
+        For j = 0 To LST_PipeResults.AFTList.Count - 1
             ' The first argument is 2 for pipes and 1 for junctions. A result above 0 checks the
             ' item.
-            If IsParameterShownInVR(2, InOutType, SelectedFilter, LST_PipeResults.RENVEVIAList(j).Value) > 0 Then
+            If IsParameterShownInVR(2, InOutType, SelectedFilter, LST_PipeResults.AFTList(j).Value) > 0 Then
                 LST_PipeResults.SetItemChecked(j, True)
             Else
                 LST_PipeResults.SetItemChecked(j, False)
@@ -551,8 +551,8 @@ Partial Friend Class VisualOptionsForm
         LST_PipeResults.SelectedIndex = -1
 
 
-        For j = 0 To LST_JctResults.RENVEVIAList.Count - 1
-            If IsParameterShownInVR(1, InOutType, SelectedFilter, LST_JctResults.RENVEVIAList(j).Value) > 0 Then
+        For j = 0 To LST_JctResults.AFTList.Count - 1
+            If IsParameterShownInVR(1, InOutType, SelectedFilter, LST_JctResults.AFTList(j).Value) > 0 Then
                 LST_JctResults.SetItemChecked(j, True)
             Else
                 LST_JctResults.SetItemChecked(j, False)

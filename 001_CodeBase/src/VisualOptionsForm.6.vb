@@ -8,7 +8,7 @@ Partial Friend Class VisualOptionsForm
 	''' Puts an "X" in column LocalTabStop (1 = object, 2 = number, 3 = name, 4 = data) of every
 	''' selected row in ShowList. Only runs while CheckedByUser is set.
 	''' </summary>
-	Private Sub SetValueAtTab(ByRef LocalTabStop As Integer, ByRef ShowList As RENVEVIAListBox)
+	Private Sub SetValueAtTab(ByRef LocalTabStop As Integer, ByRef ShowList As AFTListBox)
 		
 		Dim N As Integer
 		Dim TotalTabPos As Integer
@@ -24,9 +24,9 @@ Partial Friend Class VisualOptionsForm
 		
 		' Rows are walked from the bottom up and each renamed row is selected again, so the
 		' selection is unchanged when the loop ends.
-		For N = ShowList.RENVEVIAList.Count - 1 To 0 Step -1
+		For N = ShowList.AFTList.Count - 1 To 0 Step -1
 			If ShowList.GetSelected(N) Then
-				ItemText = ShowList.RENVEVIAList(N).Name
+				ItemText = ShowList.AFTList(N).Name
 				TotalTabPos = 0
 				' The item text is a run of space-separated columns. TotalTabPos ends on the space
 				' before column LocalTabStop. For "a b c" with LocalTabStop 2, TotalTabPos is 2
@@ -44,7 +44,7 @@ Partial Friend Class VisualOptionsForm
 				' split to land on it.
 				TotalTabPos = InStr(TotalTabPos + 1, ItemText, " ", CompareMethod.Text)
                 SecondPart = VB.Right(ItemText, Len(ItemText) - TotalTabPos + 1)
-                ShowList.RENVEVIAListChangeNameText(N, FirstPart & "X" & SecondPart)
+                ShowList.AFTListChangeNameText(N, FirstPart & "X" & SecondPart)
                 ShowList.SetSelected(N, True)
             End If
 		Next 
@@ -85,8 +85,8 @@ Partial Friend Class VisualOptionsForm
 			End If
 		End With
 			
-		For I = 0 To LST_TextOptions.RENVEVIAList.Count - 1
-			Select Case LST_TextOptions.RENVEVIAList(I).Value
+		For I = 0 To LST_TextOptions.AFTList.Count - 1
+			Select Case LST_TextOptions.AFTList(I).Value
 				Case VRTitle
 					VisualOutput.ShowTitle = LST_TextOptions.GetItemChecked(I)
 				Case VRFilename
@@ -123,17 +123,17 @@ Partial Friend Class VisualOptionsForm
 		VisualOutput.LegendFont = FontArray(VRLegendFont)
 
         If SavePipeJctShowSettings = True Then
-            For I = 0 To LST_ShowPipes.RENVEVIAList.Count - 1
-                tmpID = LST_ShowPipes.RENVEVIAList(I).Value
-                ItemText = LST_ShowPipes.RENVEVIAList(I).Name
+            For I = 0 To LST_ShowPipes.AFTList.Count - 1
+                tmpID = LST_ShowPipes.AFTList(I).Value
+                ItemText = LST_ShowPipes.AFTList(I).Name
                 ' The show flags are read back out of the row text, so the column layout written
                 ' by SetValueAtTab has to stay in step with GetShowValue.
                 PipeObj(tmpID).ShowOnVR = GetShowValue(ItemText)
             Next
 
-            For I = 0 To LST_ShowJcts.RENVEVIAList.Count - 1
-                tmpID = LST_ShowJcts.RENVEVIAList(I).Value
-                ItemText = LST_ShowJcts.RENVEVIAList(I).Name
+            For I = 0 To LST_ShowJcts.AFTList.Count - 1
+                tmpID = LST_ShowJcts.AFTList(I).Value
+                ItemText = LST_ShowJcts.AFTList(I).Name
                 JctObj(tmpID).ShowOnVR = GetShowValue(ItemText)
             Next
         End If
@@ -224,7 +224,7 @@ Partial Friend Class VisualOptionsForm
             If Err.Number <> 0 Then
                 ItemText = "The following error occurred while opening file:" & vbNewLine & vbNewLine
                 ItemText = ItemText & Space(6) & CMDialogErrorCheck(Err.Number)
-                MsgBox(ItemText, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+                MsgBox(ItemText, MsgBoxStyle.Exclamation, AFTAppName)
                 Exit Sub
             End If
 			FileName = FORMMDI.CMDialogOpen.FileName
@@ -252,7 +252,7 @@ Partial Friend Class VisualOptionsForm
 		If InHeading = 0 Then
 			'No visual options settings
 			ItemText = "The specified file does not contain Visual Report Preferences"
-			MsgBox(ItemText, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+			MsgBox(ItemText, MsgBoxStyle.Exclamation, AFTAppName)
 			FileClose(FileNum)
 		Else 
 			'File's version is up to date, proceed
@@ -326,7 +326,7 @@ Partial Friend Class VisualOptionsForm
 
         If ActiveMap < 0 Then
             Msg = "No map color/value selected yet. Please click on a color or value to select it."
-            MsgBox(Msg, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+            MsgBox(Msg, MsgBoxStyle.Exclamation, AFTAppName)
             Exit Sub
         End If
 

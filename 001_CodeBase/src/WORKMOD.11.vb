@@ -50,7 +50,7 @@ Partial Module WORKMOD
                     FORMMenus.tb_Edit_Copy.Enabled = False
                 ElseIf TypeOf GlobalMod.FORMInput.ActiveControlLast Is C1.Win.C1FlexGrid.Classic.C1FlexGridClassic Then
                     FORMMenus.tb_Edit_Copy.Enabled = True
-                ElseIf TypeOf GlobalMod.FORMInput.ActiveControlLast Is RENVEVIAListBox Or TypeOf GlobalMod.FORMInput.ActiveControlLast Is RENVEVIACheckedListBox Then
+                ElseIf TypeOf GlobalMod.FORMInput.ActiveControlLast Is AFTListBox Or TypeOf GlobalMod.FORMInput.ActiveControlLast Is AFTCheckedListBox Then
                     FORMMenus.tb_Edit_Copy.Enabled = True
                 Else
                     FORMMenus.tb_Edit_Copy.Enabled = True

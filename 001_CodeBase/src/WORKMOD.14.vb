@@ -68,7 +68,7 @@ Partial Module WORKMOD
             'oops, undelete failed
             FORMWorkspace.UndoFlag = editEnum.EditNone
             ErrString = "Could not undo delete operation."
-            VB.MsgBox(ErrString, MsgBoxStyle.Information, RENVEVIAAppName)
+            VB.MsgBox(ErrString, MsgBoxStyle.Information, AFTAppName)
             Exit Sub
         End If
 
@@ -384,12 +384,12 @@ Partial Module WORKMOD
         If Err().Number = CInt(53) Then  'file not found
             ErrString = INI_FileName & " file not found. Defaults must first be Set"
             ErrString = ErrString & " before they can be recalled as User defaults."
-            VB.MsgBox(ErrString, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+            VB.MsgBox(ErrString, MsgBoxStyle.Exclamation, AFTAppName)
         ElseIf Err().Number > 0 Then
             ErrString = "The following error occurred when opening file " & INI_FileName & ":" & vbCrLf
             ErrString = ErrString & vbCrLf & "      " & ErrorToString(Err().Number) & vbCrLf
             ErrString = ErrString & vbCrLf & "User defaults not obtained."
-            VB.MsgBox(ErrString, MsgBoxStyle.Exclamation, RENVEVIAAppName)
+            VB.MsgBox(ErrString, MsgBoxStyle.Exclamation, AFTAppName)
         End If
 
         FileClose(TempFNum)
@@ -855,7 +855,7 @@ Partial Module WORKMOD
         ' shown.
         If Len(ErrString) > 0 Then
             OKToAddNewPipe = False
-            Call VB.MsgBox(ErrString, MsgBoxStyle.Information, RENVEVIAAppName)
+            Call VB.MsgBox(ErrString, MsgBoxStyle.Information, AFTAppName)
         End If
 
     End Function
@@ -890,7 +890,7 @@ Partial Module WORKMOD
 
         If Len(ErrString) > 0 Then
             OKToAddNewJunction = False
-            Call VB.MsgBox(ErrString, MsgBoxStyle.Information, RENVEVIAAppName)
+            Call VB.MsgBox(ErrString, MsgBoxStyle.Information, AFTAppName)
         End If
 
     End Function

@@ -216,7 +216,7 @@ Partial Module WORKMOD
     End Sub
 
 
-    Public Sub MoveJunctionOffAJunction(ByVal jct As AFTDiagramJunction, ByVal diagram As AFTDiagram, Optional ByRef JunctionWasMoved As Boolean = False) 'Added 1/21/16
+    Public Sub MoveJunctionOffAJunction(ByVal jct As RENVEVIADiagramJunction, ByVal diagram As AFTDiagram, Optional ByRef JunctionWasMoved As Boolean = False) 'Added 1/21/16
         Dim Done As Boolean
 
         ' A junction is only ever pushed to the right, one grid step at a time, and the pick is
@@ -229,18 +229,18 @@ Partial Module WORKMOD
 
             For Each thing As GoObject In overlaps
 
-                If TypeOf thing Is AFTDiagramJunction Then
-                    If CType(thing, AFTDiagramJunction) Is jct Then
+                If TypeOf thing Is RENVEVIADiagramJunction Then
+                    If CType(thing, RENVEVIADiagramJunction) Is jct Then
                         Done = True
                     Else
-                        Dim otherJunc As AFTDiagramJunction = CType(thing, AFTDiagramJunction)
+                        Dim otherJunc As RENVEVIADiagramJunction = CType(thing, RENVEVIADiagramJunction)
 
                         If otherJunc.Image.Bounds.IntersectsWith(jct.Image.Bounds) Then
                             If diagram.AFTPipeDrawStyle = AFTDiagram.AFTPipeDrawStyleEnum.Isometric Then
                                 ' In isometric mode the step is the isometric snap distance rather
                                 ' than the cell width, so the moved junction lands back on the
                                 ' isometric grid.
-                                jct.DoMove(diagram, jct.Location, New PointF(jct.Location.X + CType(diagram.Grid, AFTViewGrid).AFTIsometricSnapRightDistance, jct.Location.Y))
+                                jct.DoMove(diagram, jct.Location, New PointF(jct.Location.X + CType(diagram.Grid, RENVEVIAViewGrid).AFTIsometricSnapRightDistance, jct.Location.Y))
                             Else
                                 jct.DoMove(diagram, jct.Location, New PointF(jct.Location.X + diagram.GridCellSize.Width, jct.Location.Y))
                             End If

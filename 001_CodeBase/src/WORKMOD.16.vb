@@ -519,8 +519,8 @@ GetOutNow:
 
                     End With
 
-                Case TypeOf E.Current Is RENVEVIADiagramPipe
-                    With CType(E.Current, RENVEVIADiagramPipe).RENVEVIAPipe
+                Case TypeOf E.Current Is AFTDiagramPipe
+                    With CType(E.Current, AFTDiagramPipe).RENVEVIAPipe
                         'Just in case the vectors wrong...
                         PipeChangeEffect(.PipeIndex, True)
                     End With
@@ -634,7 +634,7 @@ GetOutNow:
         End If
 
         ' "X (Y)" becomes "X - Y" after the two replacements.
-        outd = "<b>" & ToUpperRENVEVIA(pipe.NumberAndName(True, 3, False)).Replace("(", "- ").Replace(")", "") 'Remove  the duplicate info for infofathom
+        outd = "<b>" & ToUpperAFT(pipe.NumberAndName(True, 3, False)).Replace("(", "- ").Replace(")", "") 'Remove  the duplicate info for infofathom
         If EXE_Mode Then
             'Do not show object index
         Else
@@ -687,7 +687,7 @@ GetOutNow:
         For Each rowData As String() In dtypes
             DatList.Add(rowData)
         Next
-        outd = "<b>" & ToUpperRENVEVIA(jct.NumberAndName(True, 1, False)).Replace("(", "- ").Replace(")", "") 'Remove  the duplicate info for infofathom
+        outd = "<b>" & ToUpperAFT(jct.NumberAndName(True, 1, False)).Replace("(", "- ").Replace(")", "") 'Remove  the duplicate info for infofathom
         If EXE_Mode Then
             'Do not show object index
         Else

@@ -103,11 +103,11 @@ Partial Module WORKMOD
     ''' Moves a diagram object to p. No value is ever returned, so callers get Nothing.
     ''' </summary>
     Function doMove(v As RENVEVIADiagram, o As GoObject, p As PointF)
-        If TypeOf o Is RENVEVIADiagramPipe Then
+        If TypeOf o Is AFTDiagramPipe Then
             o.DoMove(v, o.Location, p)
             ' Pipes are snapped to the grid after the move, so the snap works from the new
             ' position. Junctions are not snapped.
-            CType(o, RENVEVIADiagramPipe).RENVEVIASnapToGrid(v)
+            CType(o, AFTDiagramPipe).RENVEVIASnapToGrid(v)
         Else
             o.DoMove(v, o.Location, p)
         End If
@@ -184,7 +184,7 @@ ByVal align As AlignObjectsEnum, Diagram As RENVEVIADiagram)
             Next
         End If
 
-        Dim gopipe As RENVEVIADiagramPipe
+        Dim gopipe As AFTDiagramPipe
         If Objs = COMPDATA.objtypesEnum.objtypeBoth Or Objs = COMPDATA.objtypesEnum.objtypePipe Then
             For Each gopipe In Diagram.RENVEVIAListPipesSelected
                 Select Case align

@@ -618,7 +618,7 @@ ExitHandler:
     ''' </summary>
     Public Sub SetWindowCaptions()
 
-100:    FORMMDI.Text = RENVEVIAAppName & " - " & ProjectName
+100:    FORMMDI.Text = AFTAppName & " - " & ProjectName
 
     End Sub
 

@@ -231,7 +231,7 @@ Partial Module WORKMOD
 		If Len(ErrStr) > 0 Then
 			System.Windows.Forms.Cursor.Current = Cursors.Default
 			' The cursor is reset first so the message box does not appear under a wait cursor.
-			MsgBox(ErrStr, vbOKOnly + vbInformation, RENVEVIAAppName)
+			MsgBox(ErrStr, vbOKOnly + vbInformation, AFTAppName)
 			Cancel_Op = True
 			FORMWorkspace.WorkspaceJctIndex = 0
 		Else

@@ -603,7 +603,7 @@ Partial Module WORKMOD
         End If
 
         ' Parentheses in the name become "- " and the closing one is dropped.
-        TitleStr = "<b>" + ToUpperRENVEVIA(pipe.NumberAndName(True, 3, False)).Replace("(", "- ").Replace(")", "")
+        TitleStr = "<b>" + ToUpperAFT(pipe.NumberAndName(True, 3, False)).Replace("(", "- ").Replace(")", "")
         If EXE_Mode Then
         Else
             ' The internal index is appended only outside EXE_Mode.
@@ -657,7 +657,7 @@ Partial Module WORKMOD
         Next
 
         'Now the custom data:
-        TitleStr = "<b>" + ToUpperRENVEVIA(jct.NumberAndName(True, 1, False)).Replace("(", "- ").Replace(")", "")
+        TitleStr = "<b>" + ToUpperAFT(jct.NumberAndName(True, 1, False)).Replace("(", "- ").Replace(")", "")
         If EXE_Mode Then
         Else
             TitleStr += "</b> (" & jct.JctIndex & ") "

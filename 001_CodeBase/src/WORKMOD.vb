@@ -177,7 +177,7 @@ Partial Module WORKMOD
 
       ' DefaultButton2 makes Cancel the default button, so pressing Enter keeps the junction
       ' linked and returns 0.
-      DataFlag = MsgBox(MsgString, vbQuestion + vbOKCancel Or MsgBoxStyle.DefaultButton2, GlobalMod.RENVEVIAAppName)
+      DataFlag = MsgBox(MsgString, vbQuestion + vbOKCancel Or MsgBoxStyle.DefaultButton2, GlobalMod.AFTAppName)
       If DataFlag = vbCancel Then
         AncestorResponse = 0
       End If

@@ -57,7 +57,7 @@ Partial Module WORKMOD
                 If strData.Length > 1 Then
                     ' The value is trimmed before comparing, so the padding left by the split does
                     ' not stop the match.
-                    If ToUpperRENVEVIA(strData(1).Trim()) = "UNSPECIFIED" Then
+                    If ToUpperAFT(strData(1).Trim()) = "UNSPECIFIED" Then
                         strData(1) = "<div style=""color:red"">Unspecified</div>"
                     End If
                 End If
@@ -164,7 +164,7 @@ Partial Module WORKMOD
             End If
             If usetags Then
                 If strData.Length > 1 Then
-                    If ToUpperRENVEVIA(strData(1).Trim()) = "UNSPECIFIED" Then
+                    If ToUpperAFT(strData(1).Trim()) = "UNSPECIFIED" Then
                         strData(1) = "<div style=""color:red"">Unspecified</div>"
                     End If
                 End If

@@ -21,7 +21,7 @@ Partial Class WorkspaceForm
     Friend WithEvents C1DockingTab1 As C1.Win.C1Command.C1DockingTab
     Friend WithEvents C1DockingTabPage1 As C1.Win.C1Command.C1DockingTabPage
     Friend WithEvents Splitter1 As System.Windows.Forms.Splitter
-    Friend WithEvents RenveviaPanel1 As CodeBase.RENVEVIAPanel
+    Friend WithEvents RenveviaPanel1 As CodeBase.AFTPanel
     Friend WithEvents TooltipTools As C1.Win.C1SuperTooltip.C1SuperTooltip
     Friend WithEvents IMGToolbox01 As System.Windows.Forms.ToolStripButton
     Friend WithEvents IMGToolbox02 As System.Windows.Forms.ToolStripButton

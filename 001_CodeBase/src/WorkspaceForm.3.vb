@@ -157,7 +157,7 @@ Partial Friend Class WorkspaceForm
             If duptestvalue = 1 Then
                 NewJct.Number = NewJctOldNumber 'try to return to original number
             Else
-                MsgBox(tmpmsg, MsgBoxStyle.Information, RENVEVIAAppName)
+                MsgBox(tmpmsg, MsgBoxStyle.Information, AFTAppName)
             End If
 
             NewJct.SetConnectedPipes(False)
@@ -172,7 +172,7 @@ Partial Friend Class WorkspaceForm
         If ViewerVersion Then Exit Sub
         If DemoType = 3 Then
             msg = "Cannot add pipes or junctions in Demo Option 3. You may only open one of the 81 Example and Verification files provided."
-            MsgBox(msg, MsgBoxStyle.Information, RENVEVIAAppName)
+            MsgBox(msg, MsgBoxStyle.Information, AFTAppName)
             Exit Sub
         End If
         ' The check runs once here, before the drag starts.

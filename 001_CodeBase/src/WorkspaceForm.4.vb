@@ -71,7 +71,7 @@ Partial Friend Class WorkspaceForm
                 If pipe.PipeIntersectsRectangle(rctf) Then
                     pipeFound = objJunction
                 End If
-            ElseIf TypeOf objJunction Is AFTDiagramJunction Or TypeOf objJunction Is AFTDiagramImage Then
+            ElseIf TypeOf objJunction Is RENVEVIADiagramJunction Or TypeOf objJunction Is AFTDiagramImage Then
                 objLabel = objJunction
             ElseIf TypeOf objJunction Is AFTDiagramLabel Then
                 objPipe = DirectCast(objJunction, AFTDiagramLabel).ParentObj
@@ -95,7 +95,7 @@ Partial Friend Class WorkspaceForm
         DiagramRenumber.Selection.Clear()
         If objPipe Is Nothing Then
             'do nothing
-        ElseIf TypeOf (objPipe) Is AFTDiagramJunction Then
+        ElseIf TypeOf (objPipe) Is RENVEVIADiagramJunction Then
             If bRenumberJct Then
                 DiagramRenumber.Selection.Add(objPipe)
             End If
@@ -117,7 +117,7 @@ Partial Friend Class WorkspaceForm
         setcursor(False)
     End Sub
     Friend Sub vw_ObjectDoubleClicked(ByVal sender As Object, ByVal e As Northwoods.Go.GoObjectEventArgs) Handles DiagramWS.ObjectDoubleClicked
-        Dim JunctionObj As AFTDiagramJunction
+        Dim JunctionObj As RENVEVIADiagramJunction
         Dim PipeObj As AFTDiagramPipe
         Dim AnnotationObj As AFTDiagramAnnotation
         Dim JctIdx As Integer
@@ -125,7 +125,7 @@ Partial Friend Class WorkspaceForm
         ' JctIdx and pipeIdx stay 0 unless set here. The dispatch below relies on a value above 0
         ' to tell pipes and junctions apart.
         Select Case True
-            Case TypeOf e.GoObject.ParentNode Is AFTDiagramJunction, TypeOf e.GoObject.ParentNode Is AFTDiagramLabel
+            Case TypeOf e.GoObject.ParentNode Is RENVEVIADiagramJunction, TypeOf e.GoObject.ParentNode Is AFTDiagramLabel
                 If TypeOf (e.GoObject.ParentNode) Is AFTDiagramLabel Then
                     JunctionObj = DirectCast(e.GoObject, AFTDiagramLabel).ParentObj
                     JctIdx = JunctionObj.AFTJunction.JctIndex
@@ -238,8 +238,8 @@ Proc_Exit:
             x = DiagramWS.Selection.GetEnumerator
             x.MoveNext()
             If TypeOf (x.Current) Is AFTDiagramLabel Then
-                If TypeOf (x.Current) Is AFTDiagramJunction Then
-                    DirectCast(x.Current.Parent, AFTDiagramJunction).AFTPipe.WSLabelDefaultLocation = False
+                If TypeOf (x.Current) Is RENVEVIADiagramJunction Then
+                    DirectCast(x.Current.Parent, RENVEVIADiagramJunction).AFTPipe.WSLabelDefaultLocation = False
                 ElseIf TypeOf (x.Current) Is AFTDiagramPipe Then
                     DirectCast(x.Current.Parent, AFTDiagramPipe).AFTJunction.WSLabelDefaultLocation = False
                 End If
@@ -444,9 +444,9 @@ Proc_Exit:
                                     TopLevelObj = obj.Parent
                                     If TypeOf obj Is AFTDiagramLabel Then
                                         Try
-                                            If TypeOf CType(obj, AFTDiagramLabel).ParentObj Is AFTDiagramJunction Then
-                                                CType(CType(obj, AFTDiagramLabel).ParentObj, AFTDiagramJunction).AFTPaintSelected = True
-                                                TempJunctions.Add(CType(CType(obj, AFTDiagramLabel).ParentObj, AFTDiagramJunction))
+                                            If TypeOf CType(obj, AFTDiagramLabel).ParentObj Is RENVEVIADiagramJunction Then
+                                                CType(CType(obj, AFTDiagramLabel).ParentObj, RENVEVIADiagramJunction).AFTPaintSelected = True
+                                                TempJunctions.Add(CType(CType(obj, AFTDiagramLabel).ParentObj, RENVEVIADiagramJunction))
                                             End If
                                         Catch ex As Exception
 
@@ -458,8 +458,8 @@ Proc_Exit:
                                 Case TypeOf obj Is AFTDiagramPipe
                                     TopLevelObj = obj
                                 ' For a junction, its image is what goes into the selection.
-                                Case TypeOf obj Is AFTDiagramJunction
-                                    TopLevelObj = CType(obj, AFTDiagramJunction).Image
+                                Case TypeOf obj Is RENVEVIADiagramJunction
+                                    TopLevelObj = CType(obj, RENVEVIADiagramJunction).Image
                                 Case Else
                                     If My.Computer.Keyboard.ShiftKeyDown Or My.Computer.Keyboard.CtrlKeyDown Then
                                     Else
@@ -489,8 +489,8 @@ Proc_Exit:
                                 UpdateSelectionCount()
                                 Try
                                     If TypeOf obj Is AFTDiagramLabel Then
-                                        If TypeOf CType(obj, AFTDiagramLabel).ParentObj Is AFTDiagramJunction Then
-                                            DirectCast(DirectCast(obj, AFTDiagramLabel).ParentObj, AFTDiagramJunction).InvalidateViews()
+                                        If TypeOf CType(obj, AFTDiagramLabel).ParentObj Is RENVEVIADiagramJunction Then
+                                            DirectCast(DirectCast(obj, AFTDiagramLabel).ParentObj, RENVEVIADiagramJunction).InvalidateViews()
                                         End If
                                     End If
                                 Catch ex As Exception
@@ -527,7 +527,7 @@ Proc_Exit:
                         ToolTipPropertiesShown = True
                         obj.GetContextMenuStrip(DiagramWS)
 
-                    ElseIf TypeOf obj.Parent Is AFTDiagramJunction Then
+                    ElseIf TypeOf obj.Parent Is RENVEVIADiagramJunction Then
                         ' Stored for TimerRightMouseDown_Tick.
                         GoCurrentJunction = obj.Parent
                     ElseIf TypeOf obj.Parent Is AFTDiagramPipe Then
@@ -538,7 +538,7 @@ Proc_Exit:
 
                     TopLevelObj = obj.Parent
                     If TopLevelObj Is Nothing Then
-                    ElseIf TypeOf TopLevelObj Is AFTDiagramPipe Or TypeOf TopLevelObj Is AFTDiagramJunction Or TypeOf TopLevelObj Is AFTDiagramPipe Then
+                    ElseIf TypeOf TopLevelObj Is AFTDiagramPipe Or TypeOf TopLevelObj Is RENVEVIADiagramJunction Or TypeOf TopLevelObj Is AFTDiagramPipe Then
 
                         ' A right press on an unselected item selects only that item's parent.
                         If DiagramWS.Selection.Contains(obj) Then
@@ -584,7 +584,7 @@ Proc_Exit:
         Dim x As Integer = pt.X
         Dim y As Integer = pt.Y
 
-        Dim Jctn As AFTDiagramJunction
+        Dim Jctn As RENVEVIADiagramJunction
         Dim color As Color
 
         If WorkspaceMode = workspaceModeEnum.workspaceModePan Then
@@ -611,10 +611,10 @@ Proc_Exit:
                         Dim SourcePipe As AFTDiagramPipe
                         Dim DestinationPipe As AFTDiagramPipe
                         For Each obj In PipeEnumerator
-                            Dim thisJcn As AFTDiagramJunction
-                            If TypeOf obj Is AFTDiagramJunction Or TypeOf obj Is AFTDiagramImage Then
+                            Dim thisJcn As RENVEVIADiagramJunction
+                            If TypeOf obj Is RENVEVIADiagramJunction Or TypeOf obj Is AFTDiagramImage Then
                                 If TypeOf obj Is AFTDiagramImage Then
-                                    thisJcn = DirectCast(DirectCast(obj, AFTDiagramImage).Parent, AFTDiagramJunction)
+                                    thisJcn = DirectCast(DirectCast(obj, AFTDiagramImage).Parent, RENVEVIADiagramJunction)
                                 Else
                                     thisJcn = obj
                                 End If
@@ -699,10 +699,10 @@ Proc_Exit:
                                     UseShift = True
                                 End If
                                 If UseShift Then
-                                    If TypeOf CType(selEnum.Current, AFTDiagramLabel).ParentObj Is AFTDiagramJunction Then
+                                    If TypeOf CType(selEnum.Current, AFTDiagramLabel).ParentObj Is RENVEVIADiagramJunction Then
                                         ' The label keeps its dragged position instead of its
                                         ' default one.
-                                        CType(CType(selEnum.Current, AFTDiagramLabel).ParentObj, AFTDiagramJunction).AFTJunction.WSLabelDefaultLocation = False
+                                        CType(CType(selEnum.Current, AFTDiagramLabel).ParentObj, RENVEVIADiagramJunction).AFTJunction.WSLabelDefaultLocation = False
                                     ElseIf TypeOf CType(selEnum.Current, AFTDiagramLabel).ParentObj Is AFTDiagramPipe Then
                                         CType(CType(selEnum.Current, AFTDiagramLabel).ParentObj, AFTDiagramPipe).AFTPipe.WSLabelDefaultLocation = False
                                     End If

@@ -74,7 +74,7 @@ Partial Friend Class WorkspaceForm
             End If
             ' check enabledness state for edit commands (deletability)
             For Each GoObj In DiagramWS.Selection
-                If TypeOf GoObj Is RENVEVIADiagramAnnotation _
+                If TypeOf GoObj Is AFTDiagramAnnotation _
                   Or TypeOf GoObj Is RENVEVIADiagramAnnotationLine Then
                     ' account for new, prev-disabled edit commands
                 Else
@@ -112,8 +112,8 @@ SkipUndoCheck:
                         End If
                         CurJunction = CType(objEnumerator.Current, RENVEVIADiagramJunction).RENVEVIAJunction         'SHADOW
                         JctChangeEffect(CurJunction.JctIndex, False)       'SHADOW
-                    Case TypeOf objEnumerator.Current Is RENVEVIADiagramPipe                    'SHADOW
-                        PipeChangeEffect(CType(objEnumerator.Current, RENVEVIADiagramPipe).RENVEVIAPipe.PipeIndex, False)
+                    Case TypeOf objEnumerator.Current Is AFTDiagramPipe                    'SHADOW
+                        PipeChangeEffect(CType(objEnumerator.Current, AFTDiagramPipe).RENVEVIAPipe.PipeIndex, False)
                 End Select
             Next iSel
             If DiagramWS.Selection.Count > 0 Then                               'Skip if all deselected
@@ -221,8 +221,8 @@ SkipUndoCheck:
                         'this should catch labels moved, as these are selected by themselves 
                         '... cannot do labels moved to copy more than one at a time
                         If TypeOf (objEnumerator.Current) Is RENVEVIADiagramLabel Then
-                            If TypeOf objEnumerator.Current.Parent Is RENVEVIADiagramPipe Then
-                                PipeChangeEffect(CType(objEnumerator.Current.Parent, RENVEVIADiagramPipe).RENVEVIAPipe.PipeIndex, True)   'SHADOW
+                            If TypeOf objEnumerator.Current.Parent Is AFTDiagramPipe Then
+                                PipeChangeEffect(CType(objEnumerator.Current.Parent, AFTDiagramPipe).RENVEVIAPipe.PipeIndex, True)   'SHADOW
                             ElseIf TypeOf objEnumerator.Current.Parent Is RENVEVIADiagramJunction Then
                                 CurJunction = CType(objEnumerator.Current.Parent, RENVEVIADiagramJunction).RENVEVIAJunction
                                 JctChangeEffect(CurJunction.JctIndex, True)   'SHADOW
@@ -282,7 +282,7 @@ SkipUndoCheck:
     Public Sub CheckSelection()
 
         Dim iSel As Integer
-        Dim CurRENVEVIAPipe As RENVEVIADiagramPipe
+        Dim CurRENVEVIAPipe As AFTDiagramPipe
         Dim FromPoint As PointF
         Dim ToPoint As PointF
         Dim FromRect As RectangleF
@@ -296,8 +296,8 @@ SkipUndoCheck:
             objEnumerator.MoveNext()
             'pull object from collection
             Select Case True
-                Case TypeOf objEnumerator.Current Is RENVEVIADiagramPipe
-                    CurRENVEVIAPipe = CType(objEnumerator.Current, RENVEVIADiagramPipe)
+                Case TypeOf objEnumerator.Current Is AFTDiagramPipe
+                    CurRENVEVIAPipe = CType(objEnumerator.Current, AFTDiagramPipe)
                     PipeChangeEffect(CurRENVEVIAPipe.RENVEVIAPipe.PipeIndex, False)
                     Select Case DiagramWS.Tool.ToString
                         Case Else
@@ -599,7 +599,7 @@ SkipUndoCheck:
                     If (PipeObj(FromPipeIndex).NumLengthSegments > 1) Then
                         ' A pipe with more than one length segment asks first, with No as the
                         ' default, because splitting loses its intermediate elevations.
-                        result = MsgBox("This pipe has Intermediate Elevations which will be lost if the pipe is split. Do you want to continue splitting the pipe?", MsgBoxStyle.Critical + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2 + MsgBoxStyle.Question, RENVEVIAAppName)
+                        result = MsgBox("This pipe has Intermediate Elevations which will be lost if the pipe is split. Do you want to continue splitting the pipe?", MsgBoxStyle.Critical + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2 + MsgBoxStyle.Question, AFTAppName)
                         If result = MsgBoxResult.Yes Then
                             SplitPipeIntoTwo(FromPipeIndex, _
                                              FromPoint, _

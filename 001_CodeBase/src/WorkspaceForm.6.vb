@@ -96,19 +96,19 @@ Partial Friend Class WorkspaceForm
     ''' Returns the model junction of another junction under jct's image, or Nothing if there is
     ''' none. Only the first such hit counts.
     ''' </summary>
-    Private Function JctDroppedOnJct(ByVal jct As AFTDiagramJunction) As CJctCommon
+    Private Function JctDroppedOnJct(ByVal jct As RENVEVIADiagramJunction) As CJctCommon
         Dim objects As GoCollection
         Dim obj As GoObject
-        Dim droppedonJct As AFTDiagramJunction
+        Dim droppedonJct As RENVEVIADiagramJunction
 
         objects = DiagramWS.PickObjectsInRectangle(True, True, jct.Image.Bounds, CType(2, GoPickInRectangleStyle), Nothing, 10)
         For Each obj In objects
-            If TypeOf obj Is AFTDiagramImage Or TypeOf obj Is AFTDiagramJunction Then
+            If TypeOf obj Is AFTDiagramImage Or TypeOf obj Is RENVEVIADiagramJunction Then
                 ' A hit on a junction's image is mapped to its parent junction.
                 If TypeOf obj Is AFTDiagramImage Then
-                    droppedonJct = CType(CType(obj, AFTDiagramImage).Parent, AFTDiagramJunction)
+                    droppedonJct = CType(CType(obj, AFTDiagramImage).Parent, RENVEVIADiagramJunction)
                 Else
-                    droppedonJct = CType(obj, AFTDiagramJunction)
+                    droppedonJct = CType(obj, RENVEVIADiagramJunction)
                 End If
                 ' jct's own image always lies within its own bounds, so it is skipped.
                 If droppedonJct.AFTJunction Is jct.AFTJunction Then
@@ -403,9 +403,9 @@ Partial Friend Class WorkspaceForm
             ' A click on a junction's image is recorded as its parent junction. Each branch sets
             ' only its own field, and the other current objects keep their earlier values.
             If TypeOf e.GoObject Is AFTDiagramImage Then
-                Me.GoCurrentJunction = CType(e.GoObject.Parent, AFTDiagramJunction)
-            ElseIf TypeOf e.GoObject Is AFTDiagramJunction Then
-                Me.GoCurrentJunction = CType(e.GoObject, AFTDiagramJunction)
+                Me.GoCurrentJunction = CType(e.GoObject.Parent, RENVEVIADiagramJunction)
+            ElseIf TypeOf e.GoObject Is RENVEVIADiagramJunction Then
+                Me.GoCurrentJunction = CType(e.GoObject, RENVEVIADiagramJunction)
             ElseIf TypeOf e.GoObject Is AFTDiagramPipe Then
                 Me.GoCurrentPipe = CType(e.GoObject, AFTDiagramPipe)
             End If
@@ -449,7 +449,7 @@ Partial Friend Class WorkspaceForm
                 ' Select Case True takes the first matching case, so junctions and images stop
                 ' here and are left untouched.
                 Select Case True
-                    Case TypeOf objects.Current Is AFTDiagramJunction
+                    Case TypeOf objects.Current Is RENVEVIADiagramJunction
                     Case TypeOf objects.Current Is AFTDiagramImage
                     Case TypeOf objects.Current Is AFTDiagramPipe
                         CType(objects.Current, AFTDiagramObject).AFTSnapToGrid(DiagramWS)

@@ -515,7 +515,7 @@ Partial Friend Class WorkspaceForm
                 ' A pipe's bounds can hold the box without its line crossing it, so only a pipe
                 ' whose path meets the box counts.
                 If aftpipeDg.PipeIntersectsRectangle(gRect) Then gobjP = obj
-            ElseIf TypeOf obj Is AFTDiagramJunction Or TypeOf obj Is AFTDiagramImage Then
+            ElseIf TypeOf obj Is RENVEVIADiagramJunction Or TypeOf obj Is AFTDiagramImage Then
                 gobjJ = obj
             ElseIf TypeOf obj Is AFTDiagramLabel Then
                 gobjF = obj
@@ -546,17 +546,17 @@ Partial Friend Class WorkspaceForm
                 Dim pipeObj As CPipe = CType(gobjF.Parent, AFTDiagramPipe).AFTPipe
                 PipeIdx = pipeObj.PipeIndex
                 IsPipe = True
-            Case TypeOf gobjF Is AFTDiagramJunction
-                Dim jctObj As CJctCommon = CType(gobjF, AFTDiagramJunction).AFTJunction
+            Case TypeOf gobjF Is RENVEVIADiagramJunction
+                Dim jctObj As CJctCommon = CType(gobjF, RENVEVIADiagramJunction).AFTJunction
                 JctIdx = jctObj.JctIndex
                 IsJct = True
             Case TypeOf gobjF Is AFTDiagramImage
-                Dim jctObj As CJctCommon = CType(gobjF.Parent, AFTDiagramJunction).AFTJunction
+                Dim jctObj As CJctCommon = CType(gobjF.Parent, RENVEVIADiagramJunction).AFTJunction
                 JctIdx = jctObj.JctIndex
                 IsJct = True
             Case TypeOf gobjF Is AFTDiagramLabel
-                If TypeOf CType(gobjF, AFTDiagramLabel).ParentObj Is AFTDiagramJunction Then
-                    Dim jctObj As CJctCommon = CType(CType(gobjF, AFTDiagramLabel).ParentObj, AFTDiagramJunction).AFTJunction
+                If TypeOf CType(gobjF, AFTDiagramLabel).ParentObj Is RENVEVIADiagramJunction Then
+                    Dim jctObj As CJctCommon = CType(CType(gobjF, AFTDiagramLabel).ParentObj, RENVEVIADiagramJunction).AFTJunction
                     JctIdx = jctObj.JctIndex
                     IsJct = True
                 ElseIf TypeOf CType(gobjF, AFTDiagramLabel).ParentObj Is AFTDiagramPipe Then

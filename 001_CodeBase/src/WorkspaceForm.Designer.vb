@@ -54,7 +54,7 @@ Partial Class WorkspaceForm
         Me.tbZoom = New System.Windows.Forms.TrackBar
         Me.Splitter1 = New System.Windows.Forms.Splitter
         Me.DiagramWS = New RENVEVIADiagram
-        Me.RenveviaPanel1 = New RENVEVIAPanel
+        Me.RenveviaPanel1 = New AFTPanel
         Me.C1DockingTab1 = New C1.Win.C1Command.C1DockingTab
         Me.C1DockingTabPage1 = New C1.Win.C1Command.C1DockingTabPage
         Me.ToolStrip1 = New System.Windows.Forms.ToolStrip
@@ -92,10 +92,10 @@ Partial Class WorkspaceForm
         Me.TooltipLabel = New System.Windows.Forms.ToolStripLabel
         Me.pnlUndefined = New System.Windows.Forms.Panel
         Me.LBL_AlertText = New System.Windows.Forms.Label
-        Me.pnlDiagram = New RENVEVIAPanel
+        Me.pnlDiagram = New AFTPanel
         Me.SBR = New C1.Win.C1Ribbon.C1StatusBar
         Me.SBR_Text = New C1.Win.C1Ribbon.RibbonLabel
-        Me.RenveviaLabelPoweredBy1 = New RENVEVIALabelPoweredBy
+        Me.RenveviaLabelPoweredBy1 = New AFTLabelPoweredBy
         Me.BTN_AlertText = New C1.Win.C1Ribbon.RibbonButton
         Me.AlertTextSeparator = New C1.Win.C1Ribbon.RibbonSeparator
         Me.tb_ZoomFit = New C1.Win.C1Ribbon.RibbonButton
@@ -674,7 +674,7 @@ Partial Class WorkspaceForm
         Me.RenveviaPanel1.Caption = ""
         Me.RenveviaPanel1.Controls.Add(Me.C1DockingTab1)
         Me.RenveviaPanel1.Dock = System.Windows.Forms.DockStyle.Left
-        Me.RenveviaPanel1.FrameStyle = RENVEVIAPanel.FrameStyleEnum.PictureFrame
+        Me.RenveviaPanel1.FrameStyle = AFTPanel.FrameStyleEnum.PictureFrame
         Me.RenveviaPanel1.GradientAngle = 90.0!
         Me.RenveviaPanel1.GradientButtonHoverDark = System.Drawing.SystemColors.Control
         Me.RenveviaPanel1.GradientButtonHoverLight = System.Drawing.SystemColors.Control
@@ -1089,7 +1089,7 @@ Partial Class WorkspaceForm
         Me.pnlDiagram.BorderColorShowDarkOnly = True
         Me.pnlDiagram.Caption = ""
         Me.pnlDiagram.Controls.Add(Me.DiagramWS)
-        Me.pnlDiagram.FrameStyle = RENVEVIAPanel.FrameStyleEnum.PictureFrame
+        Me.pnlDiagram.FrameStyle = AFTPanel.FrameStyleEnum.PictureFrame
         Me.pnlDiagram.GradientAngle = 90.0!
         Me.pnlDiagram.GradientButtonHoverDark = System.Drawing.SystemColors.Control
         Me.pnlDiagram.GradientButtonHoverLight = System.Drawing.SystemColors.Control

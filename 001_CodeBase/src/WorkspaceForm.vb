@@ -228,7 +228,7 @@ Partial Class WorkspaceForm
     Private icoDrag As System.Drawing.Icon
     Private GoCurrentPipe As AFTDiagramPipe
     Private GoCurrentAnnotation As AFTDiagramAnnotation
-    Private GoCurrentJunction As AFTDiagramJunction
+    Private GoCurrentJunction As RENVEVIADiagramJunction
     Dim StartPoint As PointF
     Dim selArray() As Northwoods.Go.GoObject
     Dim FirstDrag As Boolean
@@ -237,7 +237,7 @@ Partial Class WorkspaceForm
     ''' The list is created with the form and so is never Nothing. Callers clear it instead of
     ''' replacing it.
     ''' </summary>
-    Private TempJunctions As New List(Of AFTDiagramJunction)
+    Private TempJunctions As New List(Of RENVEVIADiagramJunction)
     ''' <summary>
     ''' Set when the form is created, so the first time check after a pan measures from
     ''' construction, not from an earlier pan.

@@ -18,7 +18,7 @@ Partial Friend Class WorkspaceLayers_ColorMap_Form
     Public WithEvents GrpBoxAutoColorMap As System.Windows.Forms.GroupBox
     Public WithEvents CHK_Absolute As System.Windows.Forms.CheckBox
     Public WithEvents CMB_Units As RENVEVIAUnitComboBox
-    Public WithEvents CMB_Parameter As RENVEVIAComboBox
+    Public WithEvents CMB_Parameter As AFTComboBox
     Public WithEvents LBL_Prameter As System.Windows.Forms.Label
     Public WithEvents LBL_Units As System.Windows.Forms.Label
     Public WithEvents GRD_ColorMap As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
@@ -48,7 +48,7 @@ Partial Friend Class WorkspaceLayers_ColorMap_Form
     Public WithEvents LBL_InOutDescription_GeneralDisplay As System.Windows.Forms.Label
     Public WithEvents TAB_DisplayParameters As CodeBase.RENVEVIATabPage
     Public WithEvents _FRM_TabFolder_0 As System.Windows.Forms.Panel
-    Public WithEvents CMB_NumberOfConditions As RENVEVIAComboBox
+    Public WithEvents CMB_NumberOfConditions As AFTComboBox
     Public WithEvents LabelNumberofConditions As System.Windows.Forms.Label
     Public WithEvents BTN_GenerateColorMap As System.Windows.Forms.Button
     Public WithEvents LabelHeaderColorMapMax As System.Windows.Forms.Label

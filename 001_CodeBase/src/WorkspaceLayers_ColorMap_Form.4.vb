@@ -59,11 +59,11 @@ Partial Friend Class WorkspaceLayers_ColorMap_Form
         If CMB_Parameter.SelectedIndex < 0 Then Exit Sub
 
         Dim objParam As OutputParameter
-        Dim ParamGroupText As String = CMB_Parameter.RENVEVIAListSelectedNameText
+        Dim ParamGroupText As String = CMB_Parameter.AFTListSelectedNameText
         ' Every name shown in the parameter list must be a key of GroupEnumByParameterName. The
         ' Dictionary indexer throws for a missing key.
         Dim ParamGroup As ComponentData.OutputParamGroupEnum = GroupEnumByParameterName(ParamGroupText)
-        Dim paramID As Integer = CMB_Parameter.RENVEVIAListSelectedValue
+        Dim paramID As Integer = CMB_Parameter.AFTListSelectedValue
 
         'Get the output parameter object for the selected parameter
         If ParamGroup = ComponentData.OutputParamGroupEnum.paramGroupPipe Then
@@ -99,7 +99,7 @@ Partial Friend Class WorkspaceLayers_ColorMap_Form
 
             CMB_Units.Enabled = True
         Else
-            CMB_Units.RENVEVIAList.Clear()
+            CMB_Units.AFTList.Clear()
             CMB_Units.Enabled = False
         End If
 
@@ -135,7 +135,7 @@ Partial Friend Class WorkspaceLayers_ColorMap_Form
 
             ' The units are read after the units combo was reloaded for the new parameter. The
             ' stored units then always belong to an entry in the current list.
-            LocalColorMapInfo.Units = CMB_Units.RENVEVIAListSelectedNameText
+            LocalColorMapInfo.Units = CMB_Units.AFTListSelectedNameText
 
             LocalColorMapInfo.RefreshMaxMinValues()
 
@@ -158,7 +158,7 @@ Partial Friend Class WorkspaceLayers_ColorMap_Form
 
         SetColorMapGridHeading()
         If Not LoadFlag Then
-            LocalColorMapInfo.Units = CMB_Units.RENVEVIAListSelectedNameText
+            LocalColorMapInfo.Units = CMB_Units.AFTListSelectedNameText
             LocalColorMapInfo.RefreshMaxMinValues()
             LabelColorMapMaxValue.Text = LocalColorMapInfo.Max
             LabelColorMapMinValue.Text = LocalColorMapInfo.Min
@@ -199,18 +199,18 @@ Partial Friend Class WorkspaceLayers_ColorMap_Form
         If LocalColorMapInfo.ColorMap.Count > 0 Then
 
             'Make sure the combo boxes are set to the correct index
-            For paramID_index As Integer = 0 To CMB_Parameter.RENVEVIAList.Count - 1
-                If CMB_Parameter.RENVEVIAList.Item(paramID_index).Value = LocalColorMapInfo.ParamID Then
-                    CMB_Parameter.SelectedItem = CMB_Parameter.RENVEVIAList.Item(paramID_index)
+            For paramID_index As Integer = 0 To CMB_Parameter.AFTList.Count - 1
+                If CMB_Parameter.AFTList.Item(paramID_index).Value = LocalColorMapInfo.ParamID Then
+                    CMB_Parameter.SelectedItem = CMB_Parameter.AFTList.Item(paramID_index)
                     Exit For
                 End If
             Next paramID_index
 
-            For UnitIndex As Integer = 0 To CMB_Units.RENVEVIAList.Count - 1
+            For UnitIndex As Integer = 0 To CMB_Units.AFTList.Count - 1
                 ' Units are matched by InternalName, the same text the units handler stores from
                 ' the combo.
-                If CMB_Units.RENVEVIAList(UnitIndex).InternalName = LocalColorMapInfo.Units Then
-                    CMB_Units.SelectedItem = CMB_Units.RENVEVIAList.Item(UnitIndex)
+                If CMB_Units.AFTList(UnitIndex).InternalName = LocalColorMapInfo.Units Then
+                    CMB_Units.SelectedItem = CMB_Units.AFTList.Item(UnitIndex)
                     Exit For
                 End If
             Next UnitIndex
@@ -222,16 +222,16 @@ Partial Friend Class WorkspaceLayers_ColorMap_Form
             If LocalColorMapInfo.AutoChooseParameter Then
                 'pflw has priority over flo if output has both
                 If ComponentData.OutputData.IsThereOutput Then
-                    CMB_Parameter.RENVEVIAListSetSelectedItem(14) 'pflw
+                    CMB_Parameter.AFTListSetSelectedItem(14) 'pflw
                 Else
-                    CMB_Parameter.RENVEVIAListSetSelectedItem(102) 'flo
+                    CMB_Parameter.AFTListSetSelectedItem(102) 'flo
                 End If
                 ' The parameter is picked automatically only once. Later loads use the layer's
                 ' ParamID.
                 LocalColorMapInfo.AutoChooseParameter = False
             Else
                 'Don't autopick the parameter. Set it based on the layer's value
-                CMB_Parameter.RENVEVIAListSetSelectedItem(LocalColorMapInfo.ParamID)
+                CMB_Parameter.AFTListSetSelectedItem(LocalColorMapInfo.ParamID)
             End If
         End If
 
@@ -578,7 +578,7 @@ Partial Friend Class WorkspaceLayers_ColorMap_Form
     Private Sub BTN_DefaultLocation_Click(sender As Object, e As EventArgs)
         'If NOT WSLabelDefaultLocation, then set to TRUE... update pipe label
         Dim msg As New StringBuilder()
-        msg.Append("All current text locations will be reset to ").Append(RENVEVIAAppName).AppendLine(" default values.").AppendLine("Do you want to continue?")
+        msg.Append("All current text locations will be reset to ").Append(AFTAppName).AppendLine(" default values.").AppendLine("Do you want to continue?")
 
         Dim answer As DialogResult = ShowMessage(msg, MessageBoxButtons.YesNo, MessageBoxIcon.Warning, Me)
 

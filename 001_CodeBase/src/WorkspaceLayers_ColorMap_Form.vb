@@ -31,7 +31,7 @@ Partial Class WorkspaceLayers_ColorMap_Form
     Friend WithEvents LBL_Value9 As Label
     Friend WithEvents LBL_Value8 As Label
     Friend WithEvents lbl_ParameterUnits As Label
-    Friend WithEvents CMB_AnimParameter As RENVEVIAComboBox
+    Friend WithEvents CMB_AnimParameter As AFTComboBox
     Friend WithEvents LBL_Parameter As Label
     Friend WithEvents CMB_ParameterUnits As RENVEVIAUnitComboBox
     Friend WithEvents FRM_Data As GroupBox

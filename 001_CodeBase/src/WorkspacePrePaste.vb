@@ -86,8 +86,8 @@ Public Class WorkspacePrePaste
 
             ' Pipe labels are hidden only while the bitmap is taken, keeping them out of the
             ' silhouette; the loop after the capture shows them again.
-            If TypeOf o Is RENVEVIADiagramPipe Then
-                CType(o, RENVEVIADiagramPipe).RENVEVIALabel.Visible = False
+            If TypeOf o Is AFTDiagramPipe Then
+                CType(o, AFTDiagramPipe).RENVEVIALabel.Visible = False
             End If
 
             If TypeOf o Is RENVEVIADiagramImage Then
@@ -126,8 +126,8 @@ Public Class WorkspacePrePaste
 
         For Each o As GoObject In Selection
 
-            If TypeOf o Is RENVEVIADiagramPipe Then
-                CType(o, RENVEVIADiagramPipe).RENVEVIALabel.Visible = True
+            If TypeOf o Is AFTDiagramPipe Then
+                CType(o, AFTDiagramPipe).RENVEVIALabel.Visible = True
             End If
 
         Next

@@ -989,7 +989,7 @@ Module Workspace_Layers_Module
     ''' Redraws a junction's icon in the given OLE color, where -1 means the type's default color.
     ''' It then copies that color into WSLabelColor so the label matches.
     ''' </summary>
-    Function setJctImage(ByVal jct As JunctionCommon, ByVal newColor As Integer) As Image
+    Function setJctImage(ByVal jct As CJctCommon, ByVal newColor As Integer) As Image
 
         'This is an adaptation of UpdateAppearanceOfSelectedObjects
         With jct
@@ -1794,7 +1794,7 @@ Module Workspace_Layers_Module
                 Dim curFont As Font = GlobalLayerSettings.LegendFont
                 Dim isBold As Boolean = curFont.Bold
 
-                Dim TempString = CommonStrings.ToUpperRENVEVIA(LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Colors", "", "", "", "", "", ""))
+                Dim TempString = CommonStrings.ToUpperAFT(LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Colors", "", "", "", "", "", ""))
                 LBL_ColorMapLegend.AddText(TempString, curFont, True, ContentAlignment.MiddleCenter, Color.Black, Color.Empty, LegendPadding)
 
                 'Add Parameter VRText
@@ -2716,29 +2716,29 @@ Module Workspace_Layers_Module
     ''' <param name="LocalListControl">List Control To Fill</param>
     ''' <param name="LayerCategory">Layer category to fill on list</param>
     ''' <remarks></remarks>
-    Friend Sub FillLayersRENVEVIAListControl(ByRef LocalListControl As RENVEVIAListControl, ByVal LayerCategory As Workspace_Layers_Module.LayerCategoryEnum)
+    Friend Sub FillLayersRENVEVIAListControl(ByRef LocalListControl As AFTListControl, ByVal LayerCategory As Workspace_Layers_Module.LayerCategoryEnum)
 
         LocalListControl.BindStart()
 
         ' The control's concrete type selects the add call. Any other list control type gets
         ' nothing between BindStart and BindEnd.
         Select Case True
-            Case TypeOf LocalListControl Is RENVEVIAComboBox
+            Case TypeOf LocalListControl Is AFTComboBox
                 ' ADD CONTENTS TO LIST CONTROL:
                 For Each row In getLayerRows(LayerCategory)
-                    CType(LocalListControl, RENVEVIAComboBox).RENVEVIAListAdd(row.LayerName, row.LayerID)
+                    CType(LocalListControl, AFTComboBox).AFTListAdd(row.LayerName, row.LayerID)
                 Next
 
-            Case TypeOf LocalListControl Is RENVEVIAListBox
+            Case TypeOf LocalListControl Is AFTListBox
                 ' ADD CONTENTS TO LIST CONTROL:
                 For Each row In getLayerRows(LayerCategory)
-                    CType(LocalListControl, RENVEVIAListBox).RENVEVIAListAdd(row.LayerName, row.LayerID)
+                    CType(LocalListControl, AFTListBox).AFTListAdd(row.LayerName, row.LayerID)
                 Next
 
-            Case TypeOf LocalListControl Is RENVEVIACheckedListBox
+            Case TypeOf LocalListControl Is AFTCheckedListBox
                 ' ADD CONTENTS TO LIST CONTROL:
                 For Each row In getLayerRows(LayerCategory)
-                    CType(LocalListControl, RENVEVIACheckedListBox).RENVEVIAListAdd(row.LayerName, row.LayerID)
+                    CType(LocalListControl, AFTCheckedListBox).AFTListAdd(row.LayerName, row.LayerID)
                 Next
         End Select
 
@@ -2884,7 +2884,7 @@ Module Workspace_Layers_Module
         formCancel.Show()
         Dim tempMessage As String = "Importing visual settings to Workspace Layers. This may take a minute..."
         If InitialAnalysis Then tempMessage = "Analyzing selected scenarios to determine number of layers to import. One moment..."
-        formCancel.ShowGenericMessage(RENVEVIAAppName, tempMessage, False)
+        formCancel.ShowGenericMessage(AFTAppName, tempMessage, False)
 
         formCancel.BringToFront()
         formCancel.TopMost = True
@@ -2899,8 +2899,8 @@ Module Workspace_Layers_Module
         FORMMDIControls.Enabled = False
 
         ' DISABLE TOOLBARS:
-        RENVEVIABarEnable(FORMMDI.ts_Main, False)
-        RENVEVIABarEnable(FORMMDI.tsb_Common, False)
+        AFTBarEnable(FORMMDI.ts_Main, False)
+        AFTBarEnable(FORMMDI.tsb_Common, False)
 
         ' DO NOT ACTIVATE OTHER FORMS:
         FORMMDI.DockLayer.GetDocument(PrimaryWindowEnum.GRAPH_RESULTS_WINDOW).Properties.AllowActivate = DevExpress.Utils.DefaultBoolean.[False]
@@ -2922,8 +2922,8 @@ Module Workspace_Layers_Module
         FORMMDIControls.Enabled = True
 
         ' ENABLE TOOLBARS:
-        RENVEVIABarEnable(FORMMDI.ts_Main, True)
-        RENVEVIABarEnable(FORMMDI.tsb_Common, True)
+        AFTBarEnable(FORMMDI.ts_Main, True)
+        AFTBarEnable(FORMMDI.tsb_Common, True)
 
         ' ACTIVATE OTHER FORMS:
         FORMMDI.DockLayer.GetDocument(PrimaryWindowEnum.GRAPH_RESULTS_WINDOW).Properties.AllowActivate = DevExpress.Utils.DefaultBoolean.[True]

@@ -24,7 +24,7 @@ Partial Class Workspace_Layers_PipeJunction_UC
     Friend WithEvents tb_JctsChecked As System.Windows.Forms.ToolStripLabel
     Friend WithEvents ImageCollection1 As DevExpress.Utils.ImageCollection
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
-    Friend WithEvents RenveviaPanel1 As RENVEVIAPanel
+    Friend WithEvents RenveviaPanel1 As AFTPanel
     Friend WithEvents lbl_JctSizeDefault As System.Windows.Forms.Label
     Friend WithEvents tbr_JctSizeDefault As DevExpress.XtraEditors.TrackBarControl
     Friend WithEvents lbl_PipeColorDefault As System.Windows.Forms.Label

@@ -118,7 +118,7 @@ Partial Public Class Workspace_Layers_UC
                 End If
 
             Case bbl_DeleteLayer.Name
-                If MsgBox("Are you sure you want to delete this layer? " & vbNewLine & vbNewLine & TreeList_Layer.FocusedNode.GetValue(cl_Layer), MsgBoxStyle.YesNo, RENVEVIAAppName) = MsgBoxResult.Yes Then
+                If MsgBox("Are you sure you want to delete this layer? " & vbNewLine & vbNewLine & TreeList_Layer.FocusedNode.GetValue(cl_Layer), MsgBoxStyle.YesNo, AFTAppName) = MsgBoxResult.Yes Then
                     ' Only nodes at level 1 are deleted. Other nodes carry no layer row in Tag.
                     If TreeList_Layer.FocusedNode.Level = 1 Then
 

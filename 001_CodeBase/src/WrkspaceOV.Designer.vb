@@ -27,8 +27,8 @@ Partial Class WrkspaceOV
         Me.Panel1 = New System.Windows.Forms.Panel()
         Me.GroupControl1 = New DevExpress.XtraEditors.GroupControl()
         Me.DiagramMap = New CodeBase.RENVEVIAViewMap()
-        Me.RenveviaPanel1 = New CodeBase.RENVEVIAPanel()
-        Me.RenveviaTrackBar1 = New CodeBase.RENVEVIATrackBar()
+        Me.RenveviaPanel1 = New CodeBase.AFTPanel()
+        Me.RenveviaTrackBar1 = New CodeBase.AFTTrackBar()
         Me.Button1 = New System.Windows.Forms.Button()
         CType(Me.C1CommandHolder1, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.Panel1.SuspendLayout()
@@ -128,7 +128,7 @@ Partial Class WrkspaceOV
         Me.RenveviaTrackBar1.ColorBarPen = System.Drawing.SystemColors.ControlDark
         Me.RenveviaTrackBar1.ColorElapsedInner = System.Drawing.Color.LawnGreen
         Me.RenveviaTrackBar1.ColorElapsedOuter = System.Drawing.Color.LimeGreen
-        Me.RenveviaTrackBar1.ColorScheme = CodeBase.RENVEVIATrackBar.ColorSchemes.RENVEVIAGreen
+        Me.RenveviaTrackBar1.ColorScheme = CodeBase.AFTTrackBar.ColorSchemes.AFTGreen
         Me.RenveviaTrackBar1.ColorThumbInner = System.Drawing.SystemColors.Control
         Me.RenveviaTrackBar1.ColorThumbOuter = System.Drawing.SystemColors.Control
         Me.RenveviaTrackBar1.ColorThumbPen = System.Drawing.SystemColors.ControlDark
@@ -179,9 +179,9 @@ Partial Class WrkspaceOV
     End Sub
     Friend WithEvents C1CommandHolder1 As C1.Win.C1Command.C1CommandHolder
     Friend WithEvents tb_Fit As C1.Win.C1Command.C1Command
-    Friend WithEvents RenveviaPanel1 As CodeBase.RENVEVIAPanel
+    Friend WithEvents RenveviaPanel1 As CodeBase.AFTPanel
     Friend WithEvents Button1 As System.Windows.Forms.Button
-    Friend WithEvents RenveviaTrackBar1 As CodeBase.RENVEVIATrackBar
+    Friend WithEvents RenveviaTrackBar1 As CodeBase.AFTTrackBar
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
     Friend WithEvents GroupControl1 As DevExpress.XtraEditors.GroupControl
     Friend WithEvents DiagramMap As CodeBase.RENVEVIAViewMap

@@ -1,5 +1,5 @@
 Public Class wrkSpacetools
-    Dim tb As RENVEVIAPanel
+    Dim tb As AFTPanel
     Dim lastdock As DockStyle
     Friend dockleft As Boolean = True
     Private Sub wrkSpacetools_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
@@ -11,7 +11,7 @@ Public Class wrkSpacetools
         End Try
     End Sub
     Public Shared Sub DockLR(ByVal leftside As Boolean)
-        Dim t1 As RENVEVIAPanel = FORMWorkspace.RenveviaPanel1
+        Dim t1 As AFTPanel = FORMWorkspace.RenveviaPanel1
 
         FORMWorkspace.C1DockingTab1.Alignment = TabAlignment.Bottom
         t1.BorderStyle = BorderStyle.None
@@ -78,7 +78,7 @@ Public Class wrkSpacetools
         TopLevel = True
         ShowInTaskbar = False
     End Sub
-    Public Sub LoadTools(ByVal t As RENVEVIAPanel)
+    Public Sub LoadTools(ByVal t As AFTPanel)
         ' The side is saved before Fill replaces it, so Load can place the window. LoadTools must
         ' run before the form is shown.
         lastdock = t.Dock
