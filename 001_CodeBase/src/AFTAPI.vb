@@ -1107,10 +1107,10 @@ Module AFTAPI
 
                 'Create a label and add it to the object
                 SetupObjectLabel(JctObj(Index).GoJunction)
-                JctObj(Index).GoJunction.AFTLabel.Text = JctObj(Index).LabelText
+                JctObj(Index).GoJunction.RENVEVIALabel.Text = JctObj(Index).LabelText
 
                 'Align the Label
-                JctObj(Index).GoJunction.AFTAlignLabel(AFTDiagramAlign.TopCenter)
+                JctObj(Index).GoJunction.RENVEVIAAlignLabel(RENVEVIADiagramAlign.TopCenter)
 
                 'Update the lable
                 JctObj(Index).UpdateJctLabel(True)

@@ -324,7 +324,7 @@ Friend Class AFTDiagramAnnotation
     ''' Draws Img into imgrect, either scaled or clipped at native size; exceptions are swallowed so
     ''' a bad image never interrupts painting.
     ''' </summary>
-    Public Sub DrawBitmap(ByVal g As Graphics, ByVal imgrect As RectangleF)
+    Public Sub DrawBitmap(ByVal g As System.Drawing.Graphics, ByVal imgrect As RectangleF)
         Try
             Try
                 If Not Me.Img Is Nothing Then

@@ -22,7 +22,7 @@ Friend Class AFTDiagramPipe
     End Property
     Private mDiagramVRLabel As AFTDiagramLabel
 
-    Public Property AFTJunction() As CJctCommon Implements AFTDiagramObject.AFTJunction
+    Public Property AFTJunction() As CJctCommon Implements AFTDiagramObject.RENVEVIAJunction
         Get
             AFTJunction = New CJctCommon
         End Get
@@ -63,6 +63,15 @@ Friend Class AFTDiagramPipe
     Private _ColorMapDashStyle As System.Drawing.Drawing2D.DashStyle = System.Drawing.Drawing2D.DashStyle.Solid
     Private _ColorMapLineThickness As Integer = 3
 
+    ''' <summary>
+    ''' The look a workspace layer gives the pipe: its colour (Transparent for none), line thickness
+    ''' (-1 for none), colour blend, and whether the layers show it.
+    ''' </summary>
+    Public Property LayerColor As Color = Color.Transparent
+    Public Property LayerThickness As Integer = -1
+    Public Property ColorBlend As System.Drawing.Drawing2D.ColorBlend
+    Public Property VisibleInLayer As Boolean = True
+
 
 #Region "overrides"
 
@@ -77,7 +86,7 @@ Friend Class AFTDiagramPipe
 #End Region
 
 #Region "properties"
-    Public Property AFTPipe() As CPipe
+    Public Property AFTPipe() As CPipe Implements AFTDiagramObject.RENVEVIAPipe
         Get
             Return mAFTPipe
         End Get
@@ -86,7 +95,7 @@ Friend Class AFTDiagramPipe
 
         End Set
     End Property
-    Public Property AFTJunctionType() As JunctionTypeEnum Implements AFTDiagramObject.AFTJunctionType
+    Public Property AFTJunctionType() As JunctionTypeEnum Implements AFTDiagramObject.RENVEVIAJunctionType
         Get
 
         End Get
@@ -94,7 +103,7 @@ Friend Class AFTDiagramPipe
         End Set
     End Property
 
-    Public Property AFTLabel() As AFTDiagramLabel Implements AFTDiagramObject.AFTLabel
+    Public Property AFTLabel() As AFTDiagramLabel Implements AFTDiagramObject.RENVEVIALabel
         Get
             AFTLabel = Me.Label
         End Get
@@ -102,19 +111,19 @@ Friend Class AFTDiagramPipe
         End Set
     End Property
 
-    Public Property AFTLabelAlign() As AFTDiagramAlign Implements AFTDiagramObject.AFTLabelAlign
+    Public Property AFTLabelAlign() As RENVEVIADiagramAlign Implements AFTDiagramObject.RENVEVIALabelAlign
         Get
             Return mAFTLabelAlign
         End Get
-        Set(ByVal Value As AFTDiagramAlign)
+        Set(ByVal Value As RENVEVIADiagramAlign)
             mAFTLabelAlign = Value
 
         End Set
     End Property
 
-    Public ReadOnly Property AFTType() As AFTDiagramObjectType Implements AFTDiagramObject.AFTType
+    Public ReadOnly Property AFTType() As RENVEVIADiagramObjectType Implements AFTDiagramObject.RENVEVIAType
         Get
-            AFTType = AFTDiagramObjectType.Pipe
+            AFTType = RENVEVIADiagramObjectType.Pipe
 
         End Get
 
@@ -124,7 +133,7 @@ Friend Class AFTDiagramPipe
 
 #Region "variables"
     Private mAFTPipe As CPipe
-    Private mAFTLabelAlign As AFTDiagramAlign
+    Private mAFTLabelAlign As RENVEVIADiagramAlign
     Public AFTAnchoredAnnotation As AFTDiagramAnnotation
 #End Region
 
@@ -1062,12 +1071,12 @@ Friend Class AFTDiagramPipe
 
     End Sub
 
-    Public Sub AFTAlignLabel(ByVal alignment As AFTDiagramAlign)
+    Public Sub AFTAlignLabel(ByVal alignment As RENVEVIADiagramAlign) Implements AFTDiagramObject.RENVEVIAAlignLabel
     End Sub
 
 #Region "SnapToGrid"
 
-    Public Sub AFTSnapToGrid(ByVal view As AFTDiagram)
+    Public Sub AFTSnapToGrid(ByVal view As AFTDiagram) Implements AFTDiagramObject.AFTSnapToGrid
         Dim changed As Boolean
         If view.GridSnapDrag = Northwoods.Go.GoViewSnapStyle.None Then
             ' No saved points means the pipe was just drawn, so there is nothing to restore.

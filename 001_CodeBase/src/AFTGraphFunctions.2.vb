@@ -1,20 +1,20 @@
 Partial Module AFTGraphFunctions
 
-    Public Function BuildPvSSeries_SinglePump_SystemCurve(ByVal Instruction As AFTGraphInstruction_PumpvSystem, ByVal PumpTag As Integer) As List(Of AFTSeries)
+    Public Function BuildPvSSeries_SinglePump_SystemCurve(ByVal Instruction As RENVEVIAGraphInstruction_PumpvSystem, ByVal PumpTag As Integer) As List(Of RENVEVIASeries)
 
         Dim boolCancel As Boolean
         Dim PumpSpeed As Single
         Dim FlowMax As Single
         Dim IncrQtys As Single
-        Dim SystemSeries As AFTGraphFunctions.AFTSeries
-        Dim PumpSeries As AFTGraphFunctions.AFTSeries
-        Dim PumpCorrectionSeries As AFTGraphFunctions.AFTSeries
+        Dim SystemSeries As RENVEVIAGraphFunctions.RENVEVIASeries
+        Dim PumpSeries As RENVEVIAGraphFunctions.RENVEVIASeries
+        Dim PumpCorrectionSeries As RENVEVIAGraphFunctions.RENVEVIASeries
         Dim ExitLoss As Single
-        Dim CurveSeries As AFTGraphFunctions.AFTGraphInstruction_PumpvSystem.PumpSystemCurveSeriesSet
+        Dim CurveSeries As RENVEVIAGraphFunctions.RENVEVIAGraphInstruction_PumpvSystem.PumpSystemCurveSeriesSet
         Dim BestFitClosestEOC As Single
         Dim PumpSystemPressure As Double
 
-        Dim AllSeries As New List(Of AFTGraphFunctions.AFTSeries)
+        Dim AllSeries As New List(Of RENVEVIAGraphFunctions.RENVEVIASeries)
 
         Dim PipeIndex As Integer = JctIndexFromTag(PumpTag)                             'NOTE FOR ALL JUNCTION PROPERTY OR OUTPUT VARIABLES, TAG CAN BE USED AS SUBSTITUTE FOR COLUMN
         Dim QuantityPts As Integer = Instruction.NumberOfPointsPerCurve
@@ -204,13 +204,13 @@ Partial Module AFTGraphFunctions
             '-------------------------------------------------------------------------------------------------------------------------------------
             Dim PumpSystemCurveStatus As String = "Please wait. Generating " & PumpTypeText & " curve vs. system curve. " & vbCr
             Graph.FormGraphCancel.DisplayStatus(PumpSystemCurveStatus, True)
-            SystemSeries = New AFTGraphFunctions.AFTSeries                                                          'Seems like we run out of memory if we just use clear
+            SystemSeries = New RENVEVIAGraphFunctions.RENVEVIASeries                                                          'Seems like we run out of memory if we just use clear
             If EnableBrownGarnerelFeatures Then
                 If BrownGarnerelPumpCorrectionFlag Then
-                    PumpCorrectionSeries = New AFTGraphFunctions.AFTSeries                                               'Seems like we run out of memory if we just use clear
+                    PumpCorrectionSeries = New RENVEVIAGraphFunctions.RENVEVIASeries                                               'Seems like we run out of memory if we just use clear
                 End If
                 If BrownGarnerelPumpEOCFlag Then
-                    PumpSeries = New AFTGraphFunctions.AFTSeries
+                    PumpSeries = New RENVEVIAGraphFunctions.RENVEVIASeries
                 End If
             End If
 

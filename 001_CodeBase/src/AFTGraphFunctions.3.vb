@@ -1,4 +1,4 @@
-Imports CodeBase.AFTGraphFunctions.AFTGraphInstruction_PumpvSystem
+Imports CodeBase.RENVEVIAGraphFunctions.RENVEVIAGraphInstruction_PumpvSystem
 
 Partial Module AFTGraphFunctions
 #Region "Pump v System Curve Section"
@@ -8,8 +8,8 @@ Partial Module AFTGraphFunctions
     ''' control valves are restored and the model is solved again before returning. If the sweep
     ''' fails or is cancelled, the points gathered so far are still returned.
     ''' </summary>
-    Public Function BuildPvSSeries_MultiPump_SystemCurve(ByVal Instruction As AFTGraphInstruction_PumpvSystem, ShowCorrected As Boolean) As List(Of AFTSeries)
-        Dim SeriesList As New List(Of AFTSeries)
+    Public Function BuildPvSSeries_MultiPump_SystemCurve(ByVal Instruction As RENVEVIAGraphInstruction_PumpvSystem, ShowCorrected As Boolean) As List(Of RENVEVIASeries)
+        Dim SeriesList As New List(Of RENVEVIASeries)
         Dim Cancelflag As Boolean
         Dim LegendText As String
         ' Holds the number of plot points, not the number of pumps. It may be raised below when
@@ -30,7 +30,7 @@ Partial Module AFTGraphFunctions
         ' 1 means parallel and 0 means series. This decides how flow is split between pumps and
         ' whether head is summed or averaged.
         Dim RelationShipFactor As Integer
-        If Instruction.PumpSysCurveType = AFTGraphInstruction_PumpvSystem.PumpSystemCurveTypeEnum.Parallel Then
+        If Instruction.PumpSysCurveType = RENVEVIAGraphInstruction_PumpvSystem.PumpSystemCurveTypeEnum.Parallel Then
             RelationShipFactor = 1
             CombText = "Parallel"
         Else
@@ -444,19 +444,19 @@ Partial Module AFTGraphFunctions
         ' The uncorrected series is skipped when the corrected one is shown, and both are skipped
         ' when no point was recorded.
         If ShowUncorrectedCurve And Not ShowCompositeCorrectedCurve Then
-            If QList.Count > 0 Then SeriesList.Add(New AFTSeries(LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, "System Curve", "", "", "", "", "", ""), QList, PQList, Nothing, GraphTypeEnum.PumpVsSystemCurve, 1))
+            If QList.Count > 0 Then SeriesList.Add(New RENVEVIASeries(LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, "System Curve", "", "", "", "", "", ""), QList, PQList, Nothing, GraphTypeEnum.PumpVsSystemCurve, 1))
         End If
 
         'All good up to here. Values differ in the corrections.
         If ShowCompositeCorrectedCurve Then
             If QList.Count > 0 Then
                 ' The corrected curve reuses the same flow list as the uncorrected one.
-                SeriesList.Add(New AFTSeries(LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, "System Curve", "", "", "", "", "", ""), QList, PWOList, Nothing, GraphTypeEnum.PumpVsSystemCurve, 1))
+                SeriesList.Add(New RENVEVIASeries(LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, "System Curve", "", "", "", "", "", ""), QList, PWOList, Nothing, GraphTypeEnum.PumpVsSystemCurve, 1))
 
                 For Each PumpTag In QCorrList.Keys
                     If PumpCurveFactors(PumpTag).ShowCorrection = True Then
                         Dim Speed As Single = JctObj(PumpCurveFactors(PumpTag).PumpIndex).JPump.Speed
-                        SeriesList.Add(New AFTSeries(PumpTypeText & " Correction " & AddParen("J" & JctObj(PumpCurveFactors(PumpTag).PumpIndex).Number.ToString & If(Speed <> 1, " @ " & Speed * 100 & "%", ""), False), QCorrList(PumpTag), PCorrList(PumpTag), Nothing, GraphTypeEnum.PumpVsSystemCurve, 1))
+                        SeriesList.Add(New RENVEVIASeries(PumpTypeText & " Correction " & AddParen("J" & JctObj(PumpCurveFactors(PumpTag).PumpIndex).Number.ToString & If(Speed <> 1, " @ " & Speed * 100 & "%", ""), False), QCorrList(PumpTag), PCorrList(PumpTag), Nothing, GraphTypeEnum.PumpVsSystemCurve, 1))
                     End If
                 Next
             End If

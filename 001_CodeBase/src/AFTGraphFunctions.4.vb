@@ -7,12 +7,12 @@ Partial Module AFTGraphFunctions
     ''' Parallel pumps add flow and series pumps add DP. Returns an empty list when there are no
     ''' pumps or any pump has PumpType above zero.
     ''' </summary>
-    Public Function BuildPvSSeries_MultiPump_PumpCurve(ByVal Instruction As AFTGraphInstruction_PumpvSystem,
+    Public Function BuildPvSSeries_MultiPump_PumpCurve(ByVal Instruction As RENVEVIAGraphInstruction_PumpvSystem,
                                                        ByVal ShowCorrected As Boolean,
                                                        ByVal ShowOriginalCurves As Boolean,
-                                                       ByVal PumpSpeed As Graph.AORPORProcessor.PumpSpeedEnum) As List(Of AFTSeries)
+                                                       ByVal PumpSpeed As Graph.AORPORProcessor.PumpSpeedEnum) As List(Of RENVEVIASeries)
 
-        Dim AFTList As New List(Of AFTSeries)
+        Dim AFTList As New List(Of RENVEVIASeries)
 
         Dim NumPumps As Integer = Instruction.PumpCurveSetByTag.Count
         Dim NumPoints As Integer = Instruction.NumberOfPointsPerCurve
@@ -20,7 +20,7 @@ Partial Module AFTGraphFunctions
         'Parallel?
         Dim Parallel As Integer
         ' Any curve type other than Parallel is treated as series.
-        If Instruction.PumpSysCurveType = AFTGraphInstruction_PumpvSystem.PumpSystemCurveTypeEnum.Parallel Then
+        If Instruction.PumpSysCurveType = RENVEVIAGraphInstruction_PumpvSystem.PumpSystemCurveTypeEnum.Parallel Then
             Parallel = 1
         Else
             Parallel = 0
@@ -362,7 +362,7 @@ Partial Module AFTGraphFunctions
                             End If
                             ' The flow list object is shared with the corrected series added below
                             ' for the same pump.
-                            If Save Then AFTList.Add(New AFTSeries(Label, PumpFlowsDictionary_Original(PumpTag), PumpDPsDictionary_Original(PumpTag), Nothing, GraphTypeEnum.PumpVsSystemCurve, 1))
+                            If Save Then AFTList.Add(New RENVEVIASeries(Label, PumpFlowsDictionary_Original(PumpTag), PumpDPsDictionary_Original(PumpTag), Nothing, GraphTypeEnum.PumpVsSystemCurve, 1))
                         End If
                     End With
                     PumpLabel += 1
@@ -393,7 +393,7 @@ Partial Module AFTGraphFunctions
                                         Save = True
                                     End If
                             End Select
-                            AFTList.Add(New AFTSeries(Label, PumpFlowsDictionary_Original(PumpTag), PumpDPsDictionary_Corrected(PumpTag), Nothing, GraphTypeEnum.PumpVsSystemCurve, 1))
+                            AFTList.Add(New RENVEVIASeries(Label, PumpFlowsDictionary_Original(PumpTag), PumpDPsDictionary_Corrected(PumpTag), Nothing, GraphTypeEnum.PumpVsSystemCurve, 1))
                         End If
                         PumpLabel += 1
                     End With
@@ -418,8 +418,8 @@ Partial Module AFTGraphFunctions
     ''' <summary>
     ''' Always returns an empty list; it only clears the status display.
     ''' </summary>
-    Public Function BuildPvSSeries_MultiPump_EfficiencyCurve(ByVal Instruction As AFTGraphInstruction_PumpvSystem) As List(Of AFTSeries)
-        Dim AFTList As New List(Of AFTSeries)
+    Public Function BuildPvSSeries_MultiPump_EfficiencyCurve(ByVal Instruction As RENVEVIAGraphInstruction_PumpvSystem) As List(Of RENVEVIASeries)
+        Dim AFTList As New List(Of RENVEVIASeries)
 
         Graph.FormGraphCancel.DisplayStatus("", True)
 

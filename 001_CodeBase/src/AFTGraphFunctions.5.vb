@@ -10,7 +10,7 @@ Partial Module AFTGraphFunctions
 #Region "Pump vs System Code"
 
   'Composite pump curve
-  Private Function GetCompositeCurveRawData(PumpWorkingDataByTag As Dictionary(Of Integer, PvS_PumpWorkingData), ByRef Instruction As AFTGraphInstruction_PumpvSystem, ByRef ErrFlag As Boolean, GetCorrectedCurve As Boolean) As RawDataSet
+  Private Function GetCompositeCurveRawData(PumpWorkingDataByTag As Dictionary(Of Integer, PvS_PumpWorkingData), ByRef Instruction As RENVEVIAGraphInstruction_PumpvSystem, ByRef ErrFlag As Boolean, GetCorrectedCurve As Boolean) As RawDataSet
 
     Dim CompositeExplanation As StringBuilder = Instruction.CurveExplanation
     Dim RawData As New RawDataSet
@@ -155,7 +155,7 @@ Partial Module AFTGraphFunctions
 
   End Function
 
-  Private Function CheckPumpCurvesIdentical(Instruction As AFTGraphInstruction_PumpvSystem) As Boolean
+  Private Function CheckPumpCurvesIdentical(Instruction As RENVEVIAGraphInstruction_PumpvSystem) As Boolean
 
     If EnableBrownGarnerelFeatures Then Return False
 
@@ -300,9 +300,9 @@ Partial Module AFTGraphFunctions
 
   End Function
 
-  Public Function BuildPvSSeries_Interstage_AllCurves(Instruction As AFTGraphInstruction_PumpvSystem) As List(Of AFTSeries)
+  Public Function BuildPvSSeries_Interstage_AllCurves(Instruction As RENVEVIAGraphInstruction_PumpvSystem) As List(Of RENVEVIASeries)
 
-    Dim PvSSeriesList As New List(Of AFTSeries)
+    Dim PvSSeriesList As New List(Of RENVEVIASeries)
     ' Expected layout is item 0 bleed head, item 1 discharge with bleed closed, item 2 discharge
     ' with bleed open, item 3 the two operating points (bleed, then discharge).
     Dim PumpBleedCurves As List(Of List(Of PointF)) = GetBleedPumpCurves(Instruction)
@@ -313,11 +313,11 @@ Partial Module AFTGraphFunctions
     Dim BleedOperatingPoint As PointF = PumpBleedCurves.Item(3).Item(0)
     Dim DischargeOperatingPoint As PointF = PumpBleedCurves.Item(3).Item(1)
 
-    Dim BleedHeadSeries As New AFTSeries
-    Dim DischargeHeadSeriesBleedOpen As New AFTSeries
-    Dim DischargeHeadSeriesBleedClosed As New AFTSeries
-    Dim BleedOperatingPointSeries As New AFTSeries
-    Dim DischargeOperatingPointSeries As New AFTSeries
+    Dim BleedHeadSeries As New RENVEVIASeries
+    Dim DischargeHeadSeriesBleedOpen As New RENVEVIASeries
+    Dim DischargeHeadSeriesBleedClosed As New RENVEVIASeries
+    Dim BleedOperatingPointSeries As New RENVEVIASeries
+    Dim DischargeOperatingPointSeries As New RENVEVIASeries
 
     For Each Point In BleedHeadPoints
       BleedHeadSeries.XData.Add(Point.X)
@@ -365,8 +365,8 @@ Partial Module AFTGraphFunctions
   ''' <summary>
   ''' No series are built here; the caller always receives an empty list.
   ''' </summary>
-  Public Function BuildPvSSeries_Slurry_AllCurves(Instruction As AFTGraphInstruction_PumpvSystem) As List(Of AFTSeries)
-    Dim PvSSeriesList As New List(Of AFTSeries)
+  Public Function BuildPvSSeries_Slurry_AllCurves(Instruction As RENVEVIAGraphInstruction_PumpvSystem) As List(Of RENVEVIASeries)
+    Dim PvSSeriesList As New List(Of RENVEVIASeries)
     Return PvSSeriesList
   End Function
 
@@ -384,7 +384,7 @@ Partial Module AFTGraphFunctions
 
   End Function
 
-  Private Sub GetPumpConversionFactors(Instruction As AFTGraphInstruction_PumpvSystem, ByRef PumpWorkingData As PvS_PumpWorkingData, Rho As Single)
+  Private Sub GetPumpConversionFactors(Instruction As RENVEVIAGraphInstruction_PumpvSystem, ByRef PumpWorkingData As PvS_PumpWorkingData, Rho As Single)
 
     With PumpWorkingData
 

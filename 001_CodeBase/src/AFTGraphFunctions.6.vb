@@ -13,7 +13,7 @@ Partial Module AFTGraphFunctions
     ''' <summary>
     ''' Fills Factor and Offset for converting a transient output parameter into ParamInfo.YUnits.
     ''' </summary>
-    Private Sub GetTransientXTSConversionFactorAndOffset(ByVal XTSObjType As ComponentData.objtypesEnum, ByVal ParamInfo As AFTGraphParameterInfo, ByRef Factor As Single, ByRef Offset As Single, ByVal Units As String)
+    Private Sub GetTransientXTSConversionFactorAndOffset(ByVal XTSObjType As ComponentData.objtypesEnum, ByVal ParamInfo As RENVEVIAGraphParameterInfo, ByRef Factor As Single, ByRef Offset As Single, ByVal Units As String)
 
         Dim dummy As Boolean = False
 
@@ -137,7 +137,7 @@ Partial Module AFTGraphFunctions
     ''' <summary>
     ''' Returns the main title, X axis title, Y axis title and Y2 axis title, in that order.
     ''' </summary>
-    Public Function GetGraphMainTitleAndAxesTitles(ByVal Instruction As AFTGraphInstruction) As Tuple(Of String, String, String, String)
+    Public Function GetGraphMainTitleAndAxesTitles(ByVal Instruction As RENVEVIAGraphInstruction) As Tuple(Of String, String, String, String)
 
         'This function returns the Graph Title as well as the Titles for each Axis.
 
@@ -148,7 +148,7 @@ Partial Module AFTGraphFunctions
 
         If Instruction.GraphType = GraphTypeEnum.PumpVsSystemCurve Then
 
-            Dim PumpvSystemGraphInstruction As AFTGraphInstruction_PumpvSystem = DirectCast(Instruction, AFTGraphInstruction_PumpvSystem)
+            Dim PumpvSystemGraphInstruction As RENVEVIAGraphInstruction_PumpvSystem = DirectCast(Instruction, RENVEVIAGraphInstruction_PumpvSystem)
 
             Dim PumpTags As String = ""
             Dim PumpTagShowEllipsis As Boolean = False
@@ -171,7 +171,7 @@ Partial Module AFTGraphFunctions
 
             ' A single pump curve is drawn for parallel centrifugal sets, or when exactly one
             ' curve set exists. Everything else is titled as a composite curve.
-            If PumpvSystemGraphInstruction.PumpSysCurveType = AFTGraphInstruction_PumpvSystem.PumpSystemCurveTypeEnum.CententrifugalParallel OrElse PumpvSystemGraphInstruction.PumpCurveSetByTag.Count = 1 Then
+            If PumpvSystemGraphInstruction.PumpSysCurveType = RENVEVIAGraphInstruction_PumpvSystem.PumpSystemCurveTypeEnum.CententrifugalParallel OrElse PumpvSystemGraphInstruction.PumpCurveSetByTag.Count = 1 Then
                 'We are dealing with a single Centrifugal Pump and zero or more parallel Centrifugal pumps.
                 'So, we are either drawing the curve for the first pump or the last (if there are parallel centrifugal pumps)
                 Dim PumpJctIndex As Integer = JctIndexFromTag(PumpvSystemGraphInstruction.GetFirstCurveSetPumpTag())
@@ -181,7 +181,7 @@ Partial Module AFTGraphFunctions
                     'A centrifugal pump is a Shutoff pump
                     Dim sTemp As String = ""
                     If GetAppNumber(sTemp) = 1 Then
-                        If PumpvSystemGraphInstruction.PumpSysCurveType = AFTGraphInstruction_PumpvSystem.PumpSystemCurveTypeEnum.InterstageBleed Then
+                        If PumpvSystemGraphInstruction.PumpSysCurveType = RENVEVIAGraphInstruction_PumpvSystem.PumpSystemCurveTypeEnum.InterstageBleed Then
                             Title = LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, "Interstage Bleed Pump Curve", "", "", "", "", "", "")
                         Else
                             Title = LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, "Pump Curve", "", "", "", "", "", "")
@@ -192,7 +192,7 @@ Partial Module AFTGraphFunctions
                     Title = Title & " " & LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, "vs.", "", "", "", "", "", "") & " "
                 End If
                 If GetAppNumber("") = 1 Then
-                    If PumpvSystemGraphInstruction.PumpSysCurveType = AFTGraphInstruction_PumpvSystem.PumpSystemCurveTypeEnum.InterstageBleed Then
+                    If PumpvSystemGraphInstruction.PumpSysCurveType = RENVEVIAGraphInstruction_PumpvSystem.PumpSystemCurveTypeEnum.InterstageBleed Then
                         Title = Title & LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, "Flow", "", "", "", "", "", "")
                         'Add the upstream source and it's compressor if any
                         Dim UpstreamJctTag As Integer
@@ -267,7 +267,7 @@ Partial Module AFTGraphFunctions
         ElseIf Instruction.GraphType = GraphTypeEnum.SlurrySystemCurve Then
             ' Slurry graphs share the pump-versus-system instruction type but read its
             ' slurry-specific names and flag.
-            Dim SlurryGraphInstruction As AFTGraphInstruction_PumpvSystem = DirectCast(Instruction, AFTGraphInstruction_PumpvSystem)
+            Dim SlurryGraphInstruction As RENVEVIAGraphInstruction_PumpvSystem = DirectCast(Instruction, RENVEVIAGraphInstruction_PumpvSystem)
 
             Title = ""
             ' The pump or compressor/fan "vs." prefix appears only when the pump curve is shown.
@@ -313,13 +313,13 @@ Partial Module AFTGraphFunctions
             End Select
 
             ' DirectCast throws InvalidCastException if a graph type reaching this branch is not
-            ' an AFTGraphInstruction_Standard.
-            Dim StandardGraphInstruction As AFTGraphInstruction_Standard = DirectCast(Instruction, AFTGraphInstruction_Standard)
+            ' an RENVEVIAGraphInstruction_Standard.
+            Dim StandardGraphInstruction As RENVEVIAGraphInstruction_Standard = DirectCast(Instruction, RENVEVIAGraphInstruction_Standard)
 
             ' Title and the X and Y axis titles are overwritten on every pass, so the last
             ' parameter wins. With no parameters, Title stays "" and the three axis titles come
             ' back as Nothing.
-            For Each axisParam As AFTGraphParameterInfo In StandardGraphInstruction.Parameters
+            For Each axisParam As RENVEVIAGraphParameterInfo In StandardGraphInstruction.Parameters
                 Dim TitleTemp As String = axisParam.ParameterName
                 'If Graph Type is Forces, the Title is handled here
                 If Instruction.GraphType = GraphTypeEnum.Forces Then
@@ -337,7 +337,7 @@ Partial Module AFTGraphFunctions
                             End If
                         End If
                     End If
-                    For Each LinkedParam As AFTGraphParameterInfo In axisParam.LinkedParameters
+                    For Each LinkedParam As RENVEVIAGraphParameterInfo In axisParam.LinkedParameters
                         TitleTemp = TitleTemp & ", " & LinkedParam.ParameterName
                     Next
 
@@ -351,7 +351,7 @@ Partial Module AFTGraphFunctions
 
                 ' Y2AxisTitle takes the last linked parameter seen across all parameters. It is
                 ' never assigned when no parameter has linked parameters.
-                For Each axisParam2 As AFTGraphParameterInfo In axisParam.LinkedParameters
+                For Each axisParam2 As RENVEVIAGraphParameterInfo In axisParam.LinkedParameters
                     Y2AxisTitle = axisParam2.ParameterName & If(Not UnitsExist(axisParam2.YUnits), "", " " & AddParen(GetCustomDisplayUnit(axisParam2.YUnitFamily, axisParam2.YUnits), False))
                 Next
             Next

@@ -28,8 +28,8 @@ Partial Module AFTGraphFunctions
     Dim JunctionLabels As Hashtable
 
 #Region "Standard Graph Data Functions"
-    Public Function BuildAFTGraphDataFromInstruction(ByVal Instruction As AFTGraphInstruction) As List(Of AFTGraphData)
-        Dim graphDataList As New List(Of AFTGraphData)
+    Public Function BuildAFTGraphDataFromInstruction(ByVal Instruction As RENVEVIAGraphInstruction) As List(Of RENVEVIAGraphData)
+        Dim graphDataList As New List(Of RENVEVIAGraphData)
 
         Select Case Instruction.GraphType
             Case GraphTypeEnum.TransientPipe, GraphTypeEnum.TransientJct
@@ -46,15 +46,15 @@ Partial Module AFTGraphFunctions
 
         If Instruction.GraphType <> GraphTypeEnum.PumpVsSystemCurve And Instruction.GraphType <> GraphTypeEnum.SlurrySystemCurve Then
             'Standard Graph Type
-            Dim InstructStandard As AFTGraphInstruction_Standard = CType(Instruction, AFTGraphInstruction_Standard)
+            Dim InstructStandard As RENVEVIAGraphInstruction_Standard = CType(Instruction, RENVEVIAGraphInstruction_Standard)
 
-            For Each paramInfo As AFTGraphParameterInfo In InstructStandard.Parameters
+            For Each paramInfo As RENVEVIAGraphParameterInfo In InstructStandard.Parameters
                 DesignAlertNamePlotted.Clear()
-                Dim graphData As AFTGraphData
-                If InstructStandard.AnimateMode = AFTGraphInstruction_Standard.AnimationMode.None Then
-                    graphData = New AFTGraphData
+                Dim graphData As RENVEVIAGraphData
+                If InstructStandard.AnimateMode = RENVEVIAGraphInstruction_Standard.AnimationMode.None Then
+                    graphData = New RENVEVIAGraphData
                 Else
-                    graphData = New AFTAnimatedGraphData
+                    graphData = New RENVEVIAAnimatedGraphData
 
                 End If
 
@@ -69,13 +69,13 @@ Partial Module AFTGraphFunctions
 
                     ' Scenario text goes into series names only when more than one scenario is
                     ' plotted, so lines from different scenarios stay distinct.
-                    graphData.Series.AddRange(GetAllStandardGraphSeriesForScenario(CType(Instruction, AFTGraphInstruction_Standard), paramInfo, ScenarioIndex, 1, (InstructStandard.TimeStepRangeByScenario.Keys.Count > 1)))
+                    graphData.Series.AddRange(GetAllStandardGraphSeriesForScenario(CType(Instruction, RENVEVIAGraphInstruction_Standard), paramInfo, ScenarioIndex, 1, (InstructStandard.TimeStepRangeByScenario.Keys.Count > 1)))
 
                     For Each paramLink In paramInfo.LinkedParameters
                         ' The axis is decided by the primary parameter. A linked parameter shares
                         ' axis 1 only when CombineAxes accepts the primary.
-                        Dim axis As Integer = If(CombineAxes(CType(Instruction, AFTGraphInstruction_Standard), paramInfo) = True, 1, 2)
-                        graphData.Series.AddRange(GetAllStandardGraphSeriesForScenario(CType(Instruction, AFTGraphInstruction_Standard), paramLink, ScenarioIndex, axis, (InstructStandard.TimeStepRangeByScenario.Keys.Count > 1)))
+                        Dim axis As Integer = If(CombineAxes(CType(Instruction, RENVEVIAGraphInstruction_Standard), paramInfo) = True, 1, 2)
+                        graphData.Series.AddRange(GetAllStandardGraphSeriesForScenario(CType(Instruction, RENVEVIAGraphInstruction_Standard), paramLink, ScenarioIndex, axis, (InstructStandard.TimeStepRangeByScenario.Keys.Count > 1)))
                     Next
 
                     TransOutFile.CloseFile(False)
@@ -90,15 +90,15 @@ Partial Module AFTGraphFunctions
                             For Each flowPathName In InstructStandard.ProfilePlotFlowPathByGroupName.Keys
                                 ' Alert lines span the X values of the first series, for every
                                 ' flow path and linked parameter.
-                                graphData.Series.AddRange(BuildAllDesignAlertSeriesForParam(CType(Instruction, AFTGraphInstruction_Standard), paramInfo, graphData.Series(0).XData, 1, flowPathName))
+                                graphData.Series.AddRange(BuildAllDesignAlertSeriesForParam(CType(Instruction, RENVEVIAGraphInstruction_Standard), paramInfo, graphData.Series(0).XData, 1, flowPathName))
                                 For Each paramLink In paramInfo.LinkedParameters
-                                    graphData.Series.AddRange(BuildAllDesignAlertSeriesForParam(CType(Instruction, AFTGraphInstruction_Standard), paramLink, graphData.Series(0).XData, 2, flowPathName))
+                                    graphData.Series.AddRange(BuildAllDesignAlertSeriesForParam(CType(Instruction, RENVEVIAGraphInstruction_Standard), paramLink, graphData.Series(0).XData, 2, flowPathName))
                                 Next
                             Next
                         Else
-                            graphData.Series.AddRange(BuildAllDesignAlertSeriesForParam(CType(Instruction, AFTGraphInstruction_Standard), paramInfo, graphData.Series(0).XData, 1))
+                            graphData.Series.AddRange(BuildAllDesignAlertSeriesForParam(CType(Instruction, RENVEVIAGraphInstruction_Standard), paramInfo, graphData.Series(0).XData, 1))
                             For Each paramLink In paramInfo.LinkedParameters
-                                graphData.Series.AddRange(BuildAllDesignAlertSeriesForParam(CType(Instruction, AFTGraphInstruction_Standard), paramLink, graphData.Series(0).XData, 2))
+                                graphData.Series.AddRange(BuildAllDesignAlertSeriesForParam(CType(Instruction, RENVEVIAGraphInstruction_Standard), paramLink, graphData.Series(0).XData, 2))
                             Next
                         End If
                     End If
@@ -112,8 +112,8 @@ Partial Module AFTGraphFunctions
                 graphData.JunctionLabelInfo = JunctionLabels
 
                 ' populate staticSeriesList within graph data...
-                If TypeOf graphData Is AFTAnimatedGraphData Then
-                    Dim graphDataA = CType(graphData, AFTAnimatedGraphData)
+                If TypeOf graphData Is RENVEVIAAnimatedGraphData Then
+                    Dim graphDataA = CType(graphData, RENVEVIAAnimatedGraphData)
                     ' Static series take everything built so far, including design-alert lines,
                     ' before any per-timestep series are added.
                     graphDataA.StaticSeries.AddRange(graphDataA.Series)
@@ -122,8 +122,8 @@ Partial Module AFTGraphFunctions
                     For Each ScenarioIndex In InstructStandard.TimeStepRangeByScenario.Keys
                         ' Timestep 0 is created once, and then every scenario's profile series are
                         ' appended to the same list.
-                        If Not graphDataA.SeriesByTimestep.ContainsKey(0) Then graphDataA.SeriesByTimestep.Add(0, New List(Of AFTSeries)())
-                        graphDataA.SeriesByTimestep(0).AddRange(BuildProfileSeriesForScenarioAtTimeStep(CType(graphData, AFTAnimatedGraphData), ScenarioIndex, 0, True))
+                        If Not graphDataA.SeriesByTimestep.ContainsKey(0) Then graphDataA.SeriesByTimestep.Add(0, New List(Of RENVEVIASeries)())
+                        graphDataA.SeriesByTimestep(0).AddRange(BuildProfileSeriesForScenarioAtTimeStep(CType(graphData, RENVEVIAAnimatedGraphData), ScenarioIndex, 0, True))
                     Next
 
                 End If
@@ -136,7 +136,7 @@ Partial Module AFTGraphFunctions
 
                 ' Add Y axis for Each parameter linked parameter
                 For Each paramLink In paramInfo.LinkedParameters
-                    Dim axis As Integer = If(CombineAxes(CType(Instruction, AFTGraphInstruction_Standard), paramInfo) = True, 1, 2)
+                    Dim axis As Integer = If(CombineAxes(CType(Instruction, RENVEVIAGraphInstruction_Standard), paramInfo) = True, 1, 2)
                     If axis = 2 Then
                         graphData.YTitles.Add(paramLink.ParameterName + If(UnitsExist(paramLink.YUnits), " " + AddParen(GetCustomDisplayUnit(paramLink.YUnitFamily, paramLink.YUnits), False), ""))
                     Else
@@ -155,22 +155,22 @@ Partial Module AFTGraphFunctions
             FORMGraph.RunningSolverForSystemCurve = True
 
 
-            Dim thread_data As New AFTGraphData()
-            Dim instruct As AFTGraphInstruction_PumpvSystem = CType(Instruction, AFTGraphInstruction_PumpvSystem)
+            Dim thread_data As New RENVEVIAGraphData()
+            Dim instruct As RENVEVIAGraphInstruction_PumpvSystem = CType(Instruction, RENVEVIAGraphInstruction_PumpvSystem)
 
 
             If Instruction.GraphType <> GraphTypeEnum.SlurrySystemCurve Then
                 ' Called for every non-slurry curve type, but its result is used only in the
                 ' multi-pump branch.
-                Dim pumpSysCurveSet As AFTGraphInstruction_PumpvSystem.PumpSystemCurveSeriesSet = instruct.GetCompositeCurveSetAndDetach()
+                Dim pumpSysCurveSet As RENVEVIAGraphInstruction_PumpvSystem.PumpSystemCurveSeriesSet = instruct.GetCompositeCurveSetAndDetach()
 
-                If instruct.PumpSysCurveType <> AFTGraphInstruction_PumpvSystem.PumpSystemCurveTypeEnum.InterstageBleed Then
+                If instruct.PumpSysCurveType <> RENVEVIAGraphInstruction_PumpvSystem.PumpSystemCurveTypeEnum.InterstageBleed Then
                     If instruct.PumpCurveSetByTag.Count = 1 Then
 
                         Dim pumpTag As Integer = instruct.GetFirstCurveSetPumpTag()
 
-                        thread_data.Series.AddRange(BuildPvSSeries_SinglePump_SystemCurve(CType(Instruction, AFTGraphInstruction_PumpvSystem), pumpTag))
-                        thread_data.Series.AddRange(BuildPvSSeries_SinglePump_PumpCurve(CType(Instruction, AFTGraphInstruction_PumpvSystem), pumpTag))
+                        thread_data.Series.AddRange(BuildPvSSeries_SinglePump_SystemCurve(CType(Instruction, RENVEVIAGraphInstruction_PumpvSystem), pumpTag))
+                        thread_data.Series.AddRange(BuildPvSSeries_SinglePump_PumpCurve(CType(Instruction, RENVEVIAGraphInstruction_PumpvSystem), pumpTag))
 
                         If instruct.ShowEfficiencyCurves Then
                             thread_data.Series.AddRange(BuildPvSSeries_SinglePump_PumpEfficiencyCurve(instruct, pumpTag))
@@ -180,8 +180,8 @@ Partial Module AFTGraphFunctions
                         ' Both flags are False when there is no composite curve set.
                         Dim showCatalog As Boolean = (pumpSysCurveSet IsNot Nothing AndAlso pumpSysCurveSet.ShowCorrected)
                         Dim showCurves As Boolean = pumpSysCurveSet IsNot Nothing AndAlso (pumpSysCurveSet.ShowCatalog Or pumpSysCurveSet.ShowCurve)
-                        thread_data.Series.AddRange(BuildPvSSeries_MultiPump_SystemCurve(CType(Instruction, AFTGraphInstruction_PumpvSystem), showCatalog))
-                        thread_data.Series.AddRange(BuildPvSSeries_MultiPump_CompositePumpCurve(CType(Instruction, AFTGraphInstruction_PumpvSystem), showCurves, showCatalog))
+                        thread_data.Series.AddRange(BuildPvSSeries_MultiPump_SystemCurve(CType(Instruction, RENVEVIAGraphInstruction_PumpvSystem), showCatalog))
+                        thread_data.Series.AddRange(BuildPvSSeries_MultiPump_CompositePumpCurve(CType(Instruction, RENVEVIAGraphInstruction_PumpvSystem), showCurves, showCatalog))
 
                         ' The flags are recomputed from the individual pumps, independent of the
                         ' composite set's settings.
@@ -193,16 +193,16 @@ Partial Module AFTGraphFunctions
                         If showCurves Or showCatalog Then
                             ' Individual-pump curves are appended in this order: no speed, then
                             ' full speed, then minimum speed.
-                            thread_data.Series.AddRange(BuildPvSSeries_MultiPump_PumpCurve(CType(Instruction, AFTGraphInstruction_PumpvSystem), showCatalog, showCurves, Graph.AORPORProcessor.PumpSpeedEnum.None))
+                            thread_data.Series.AddRange(BuildPvSSeries_MultiPump_PumpCurve(CType(Instruction, RENVEVIAGraphInstruction_PumpvSystem), showCatalog, showCurves, Graph.AORPORProcessor.PumpSpeedEnum.None))
                         End If
 
 
                         If instruct.AreAnyFullSpeedPumpsShown Then
-                            thread_data.Series.AddRange(BuildPvSSeries_MultiPump_PumpCurve(CType(Instruction, AFTGraphInstruction_PumpvSystem), showCatalog, showCurves, Graph.AORPORProcessor.PumpSpeedEnum.FullSpeed))
+                            thread_data.Series.AddRange(BuildPvSSeries_MultiPump_PumpCurve(CType(Instruction, RENVEVIAGraphInstruction_PumpvSystem), showCatalog, showCurves, Graph.AORPORProcessor.PumpSpeedEnum.FullSpeed))
                         End If
 
                         If instruct.AreAnyMinSpeedPumpsShown Then
-                            thread_data.Series.AddRange(BuildPvSSeries_MultiPump_PumpCurve(CType(Instruction, AFTGraphInstruction_PumpvSystem), showCatalog, showCurves, Graph.AORPORProcessor.PumpSpeedEnum.MinSpeed))
+                            thread_data.Series.AddRange(BuildPvSSeries_MultiPump_PumpCurve(CType(Instruction, RENVEVIAGraphInstruction_PumpvSystem), showCatalog, showCurves, Graph.AORPORProcessor.PumpSpeedEnum.MinSpeed))
                         End If
 
                         If instruct.ShowEfficiencyCurves Then
@@ -246,8 +246,8 @@ Partial Module AFTGraphFunctions
     ''' <summary>
     ''' Other graph types leave Result as Nothing.
     ''' </summary>
-    Public Function GetAllStandardGraphSeriesForScenario(ByVal Instruction As AFTGraphInstruction_Standard, ByVal ParamInfo As AFTGraphParameterInfo, ByVal ScenarioIndex As Integer, ByVal YAxisNum As Integer, ByVal AddScenarioText As Boolean) As List(Of AFTSeries)
-        Dim Result As List(Of AFTSeries)
+    Public Function GetAllStandardGraphSeriesForScenario(ByVal Instruction As RENVEVIAGraphInstruction_Standard, ByVal ParamInfo As RENVEVIAGraphParameterInfo, ByVal ScenarioIndex As Integer, ByVal YAxisNum As Integer, ByVal AddScenarioText As Boolean) As List(Of RENVEVIASeries)
+        Dim Result As List(Of RENVEVIASeries)
 
         Select Case Instruction.GraphType
             Case GraphTypeEnum.TransientPipe
@@ -256,7 +256,7 @@ Partial Module AFTGraphFunctions
                 Result = BuildAllTransientJunctionSeriesForScenario(Instruction, ParamInfo, ScenarioIndex, YAxisNum, AddScenarioText)
 
             Case GraphTypeEnum.Profile
-                Dim allSeries As New List(Of AFTSeries)
+                Dim allSeries As New List(Of RENVEVIASeries)
 
                 For Each flowPathName In Instruction.ProfilePlotFlowPathByGroupName.Keys
                     allSeries.AddRange(BuildAllProfileSeriesForScenario(Instruction, ParamInfo, ScenarioIndex, YAxisNum, AddScenarioText, flowPathName, -1))
@@ -276,7 +276,7 @@ Partial Module AFTGraphFunctions
     ''' True only for app 9 water-hammer analysis with those IDs. App 1 and app 9 steady profiles
     ''' always get separate axes.
     ''' </summary>
-    Private Function CombineAxes(ByVal Instruction As AFTGraphInstruction_Standard, ByVal Param As AFTGraphParameterInfo) As Boolean
+    Private Function CombineAxes(ByVal Instruction As RENVEVIAGraphInstruction_Standard, ByVal Param As RENVEVIAGraphParameterInfo) As Boolean
         If Instruction.GraphType = GraphTypeEnum.TransientPipe AndAlso (Param.ParameterID = 3 Or Param.ParameterID = 15 Or Param.ParameterID = 4) Then
             Return True
         End If
@@ -297,8 +297,8 @@ Partial Module AFTGraphFunctions
     ''' Builds one constant-value series for each distinct design alert on the devices plotted for
     ''' this parameter.
     ''' </summary>
-    Public Function BuildAllDesignAlertSeriesForParam(ByVal Instruction As AFTGraphInstruction_Standard, ByVal ParamInfo As AFTGraphParameterInfo, ByVal XValues As List(Of Single), ByVal YAxisNum As Integer, Optional ByVal GroupName As String = "") As List(Of AFTSeries)
-        Dim Result As New List(Of AFTSeries)
+    Public Function BuildAllDesignAlertSeriesForParam(ByVal Instruction As RENVEVIAGraphInstruction_Standard, ByVal ParamInfo As RENVEVIAGraphParameterInfo, ByVal XValues As List(Of Single), ByVal YAxisNum As Integer, Optional ByVal GroupName As String = "") As List(Of RENVEVIASeries)
+        Dim Result As New List(Of RENVEVIASeries)
 
         Dim isJunction As Boolean = (Instruction.GraphType = GraphTypeEnum.TransientJct)
         Dim isXTS As Boolean = (Instruction.GraphType = GraphTypeEnum.TransientXTS)
@@ -406,7 +406,7 @@ Partial Module AFTGraphFunctions
 
                     ' A group name, when given, is appended so that alert lines for different flow
                     ' paths are told apart.
-                    Dim s As New AFTSeries(Name & If(GroupName = "", "", " - " & GroupName), XValues, Xdata, ParamInfo, Instruction.GraphType, YAxisNum)
+                    Dim s As New RENVEVIASeries(Name & If(GroupName = "", "", " - " & GroupName), XValues, Xdata, ParamInfo, Instruction.GraphType, YAxisNum)
                     s.IsDesignAlertSeries = True
                     Result.Add(s)
                     DesignAlertNamePlotted.Add(Name)
@@ -420,7 +420,7 @@ Partial Module AFTGraphFunctions
     ''' <summary>
     ''' Determines if the parameter is of Pressure UnitFamily. Currently doesn't include delta pressures.  Used to determine if can convert Design Alert
     ''' </summary>
-    Private Function IsDAParamPressure(ByVal Instruction As AFTGraphInstruction_Standard, ByVal isJct As Boolean,
+    Private Function IsDAParamPressure(ByVal Instruction As RENVEVIAGraphInstruction_Standard, ByVal isJct As Boolean,
                                        ByVal ParamID As Integer, ByVal XTSObjType As ComponentData.objtypesEnum) As Boolean
         ' Water-hammer junctions match a fixed ID list and pipes match IDs 1 and 2. XTS graphs go
         ' by the output parameter's unit type, and other graphs match IDs 11 and 12.

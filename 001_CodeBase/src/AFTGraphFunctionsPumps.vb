@@ -7,10 +7,10 @@ Partial Module AFTGraphFunctions
     ''' <summary>
     ''' This routine builds the composite curve of the selected pumps, arranged in parallel or in series, and explains each graphed data point.
     ''' </summary>
-    Public Function BuildPvSSeries_MultiPump_CompositePumpCurve(Instruction As AFTGraphInstruction_PumpvSystem, ShowCatalog As Boolean, ShowCorrected As Boolean) As List(Of AFTSeries)
-        Dim PumpSeries As New List(Of AFTSeries)
+    Public Function BuildPvSSeries_MultiPump_CompositePumpCurve(Instruction As RENVEVIAGraphInstruction_PumpvSystem, ShowCatalog As Boolean, ShowCorrected As Boolean) As List(Of RENVEVIASeries)
+        Dim PumpSeries As New List(Of RENVEVIASeries)
         Dim NumberOfPumps As Integer = Instruction.PumpCurveSetByTag.Count
-        Dim ComPumpSeries As AFTSeries 'done to dimension the Composite pump series
+        Dim ComPumpSeries As RENVEVIASeries 'done to dimension the Composite pump series
         'Note that even though this routine definately handles multipumps some of the code in the BuildPvsSystem curve routines needed to be moved from
         'their individual home routines.
 
@@ -28,7 +28,7 @@ Partial Module AFTGraphFunctions
             Dim NumberOfPointsPerCurve As Integer = .NumberOfPointsPerCurve
             'then find if we are dealing with a parallel or series arrangement
             Dim relationship As String = ""
-            Dim IsParallelCurve As Boolean = .PumpSysCurveType = AFTGraphInstruction_PumpvSystem.PumpSystemCurveTypeEnum.Parallel
+            Dim IsParallelCurve As Boolean = .PumpSysCurveType = RENVEVIAGraphInstruction_PumpvSystem.PumpSystemCurveTypeEnum.Parallel
             Dim CompositeFlowFactor As Integer
             If IsParallelCurve Then
                 CompositeFlowFactor = 1
@@ -241,12 +241,12 @@ Partial Module AFTGraphFunctions
                 ' When ShowCorrected is set, the corrected series replaces the catalog series
                 ' instead of being added beside it.
                 If ShowCatalog And Not ShowCorrected Then
-                    ComPumpSeries = New AFTSeries("", listx, listy, Nothing, GraphTypeEnum.PumpVsSystemCurve, 1)
+                    ComPumpSeries = New RENVEVIASeries("", listx, listy, Nothing, GraphTypeEnum.PumpVsSystemCurve, 1)
                     ComPumpSeries.Name = "Composite " & PumpTypeText & " Curve (All)"
                     PumpSeries.Add(ComPumpSeries)
                 End If
                 If ShowCorrected Then
-                    Dim CorPumpSeries = New AFTSeries("", listx, listy, Nothing, GraphTypeEnum.PumpVsSystemCurve, 1)
+                    Dim CorPumpSeries = New RENVEVIASeries("", listx, listy, Nothing, GraphTypeEnum.PumpVsSystemCurve, 1)
                     CorPumpSeries.Name = "Composite " & PumpTypeText & " Curve Corrected (All)"
                     PumpSeries.Add(CorPumpSeries)
                 End If

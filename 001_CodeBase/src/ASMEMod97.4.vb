@@ -12,8 +12,6 @@ Partial Module ASMEMod97
 	'Internal Constants to Module Variable Dec
 
 	'Reducing values of the backward equations
-	Private Const SStar2_BWHS2a As Double = 12
-	Private Const PStar3_BWHS3a As Double = 99
 
 #End Region
 
@@ -23,7 +21,6 @@ Partial Module ASMEMod97
 	' VALID RANGE OF THE INDUSTRIAL FORMULATION ASME 1997
 	'======================================================================================================
 	'
-	Private Const P5max As Double = 10 '(MPa) P5max, the Pressure limit for region 5
 	'
 	'======================================================================================================
 

@@ -3,17 +3,6 @@ Option Explicit On
 Imports VB = Microsoft.VisualBasic
 Partial Module ASMEMod97
 	
-	Private Const SmallN2b2c_1 As Double = 905.84278514723
-	Private Const SmallN2b2c_2 As Double = -0.67955786399241
-	Private Const SmallN2b2c_3 As Double = 0.00012809002730136
-	Private Const SmallN2a2b_1 As Double = -3498.98083432139
-	Private Const SmallN2a2b_2 As Double = 2575.60716905876
-	Private Const SmallN2a2b_3 As Double = -421.073558227969
-	Private Const SmallN2a2b_4 As Double = 27.6349063799944
-	Private Const SmallN3a3b_1 As Double = 2014.64004206875
-	Private Const SmallN3a3b_2 As Double = 3.74696550136983
-	Private Const SmallN3a3b_3 As Double = -0.0219921901054187
-	Private Const SmallN3a3b_4 As Double = 8.7513168600995E-05
 
 
 	

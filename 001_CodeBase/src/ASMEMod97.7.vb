@@ -1,10 +1,6 @@
 Partial Module ASMEMod97
 
     ''' <summary>
-    ''' In this code P5max only enters the region 2, subregion 2 entropy term as the constant 10.
-    ''' </summary>
-    Const P5max As Double = 10
-    ''' <summary>
     ''' Returns density as 1 / Vbar, where Vbar is a term sum times a scale. Only Region 3 with
     ''' Property2 3 or 6 and SubRegion 4 or 5 sets Vbar. Every other mix leaves Vbar at 0, and
     ''' Double division 1 / 0 returns +Infinity rather than raising an error.

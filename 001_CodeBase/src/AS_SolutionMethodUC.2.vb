@@ -11,8 +11,8 @@ Partial Friend Class AS_SolutionMethodUC
     Public WithEvents CHK_UseLumpedMethodFirst As System.Windows.Forms.CheckBox
     Public WithEvents CHK_AllowIsothermalPipeOverride As System.Windows.Forms.CheckBox
     Public WithEvents TXT_IsothermalTemperature As System.Windows.Forms.TextBox
-    Public WithEvents CMB_IsothermalTemperatureUnits As RENVEVIAUnitComboBox
-    Public WithEvents CMB_LengthUnits As RENVEVIAUnitComboBox
+    Public WithEvents CMB_IsothermalTemperatureUnits As AFTUnitComboBox
+    Public WithEvents CMB_LengthUnits As AFTUnitComboBox
     Public WithEvents OPT_IncrementType_Length As System.Windows.Forms.RadioButton
     Public WithEvents OPT_IncrementType_NumSegment As System.Windows.Forms.RadioButton
     Public WithEvents TXT_LengthSegments As System.Windows.Forms.TextBox
@@ -24,7 +24,7 @@ Partial Friend Class AS_SolutionMethodUC
     Public WithEvents OPT_EnthalpyToleranceType_Absolute As System.Windows.Forms.RadioButton
     Public WithEvents OPT_EnthalpyToleranceType_Relative As System.Windows.Forms.RadioButton
     Public WithEvents TXT_Enthalpy_Tolerance_Relative As System.Windows.Forms.TextBox
-    Public WithEvents CMB_Enthalpy_AbsToleranceUnits As RENVEVIAUnitComboBox
+    Public WithEvents CMB_Enthalpy_AbsToleranceUnits As AFTUnitComboBox
     Public WithEvents OPT_EnthalpyToleranceType_Either As System.Windows.Forms.RadioButton
     Public WithEvents OPT_EnthalpyToleranceType_Both As System.Windows.Forms.RadioButton
     Public WithEvents TXT_Enthalpy_Tolerance_Absolute As System.Windows.Forms.TextBox
@@ -39,13 +39,13 @@ Partial Friend Class AS_SolutionMethodUC
     Public WithEvents TXT_Flowrate_Tolerance_Absolute As System.Windows.Forms.TextBox
     Public WithEvents OPT_FlowToleranceType_Both As System.Windows.Forms.RadioButton
     Public WithEvents OPT_FlowToleranceType_Either As System.Windows.Forms.RadioButton
-    Public WithEvents CMB_Flowrate_AbsToleranceUnits As RENVEVIAUnitComboBox
+    Public WithEvents CMB_Flowrate_AbsToleranceUnits As AFTUnitComboBox
     Public WithEvents TXT_Flowrate_Tolerance_Relative As System.Windows.Forms.TextBox
     Public WithEvents OPT_FlowToleranceType_Relative As System.Windows.Forms.RadioButton
     Public WithEvents OPT_FlowToleranceType_Absolute As System.Windows.Forms.RadioButton
     Public WithEvents FRM_Flowrate As System.Windows.Forms.GroupBox
     Public WithEvents CHK_UseExhaustivePressureTolerance As System.Windows.Forms.CheckBox
-    Public WithEvents CMB_Pressure_AbsToleranceUnits As RENVEVIAUnitComboBox
+    Public WithEvents CMB_Pressure_AbsToleranceUnits As AFTUnitComboBox
     Public WithEvents TXT_Pressure_Tolerance_Relative As System.Windows.Forms.TextBox
     Public WithEvents OPT_PressureToleranceType_Relative As System.Windows.Forms.RadioButton
     Public WithEvents OPT_PressureToleranceType_Absolute As System.Windows.Forms.RadioButton
@@ -58,7 +58,7 @@ Partial Friend Class AS_SolutionMethodUC
     Public WithEvents TXT_LocalIterations As System.Windows.Forms.TextBox
     Public WithEvents TXT_MaximumPressureLimit As System.Windows.Forms.TextBox
     Public WithEvents TXT_MinimumPressureLimit As System.Windows.Forms.TextBox
-    Public WithEvents CMB_PressureLimitUnits As RENVEVIAUnitComboBox
+    Public WithEvents CMB_PressureLimitUnits As AFTUnitComboBox
     Public WithEvents FRM_GlobalPressureLimits As System.Windows.Forms.GroupBox
     Public WithEvents TXT_LocalIterationTolerance As System.Windows.Forms.TextBox
     Public WithEvents CMB_LocalIteration As AFTComboBox
@@ -70,7 +70,7 @@ Partial Friend Class AS_SolutionMethodUC
     Public WithEvents TXT_PressureRelaxation As System.Windows.Forms.TextBox
     Public WithEvents OPT_Relax_Automatic As System.Windows.Forms.RadioButton
     Public WithEvents OPT_Relax_Fixed As System.Windows.Forms.RadioButton
-    Public WithEvents CMB_TemperatureLimitUnits As RENVEVIAUnitComboBox
+    Public WithEvents CMB_TemperatureLimitUnits As AFTUnitComboBox
     Public WithEvents TXT_MinimumTemperatureLimit As System.Windows.Forms.TextBox
     Public WithEvents TXT_MaximumTemperatureLimit As System.Windows.Forms.TextBox
     Public WithEvents FRM_GlobalTemperatureLimits As System.Windows.Forms.GroupBox
@@ -85,7 +85,7 @@ Partial Friend Class AS_SolutionMethodUC
     Friend WithEvents LBL_NumPipeThermSections As System.Windows.Forms.Label
     Friend WithEvents LBL_HEXLimitation As System.Windows.Forms.Label
     Public WithEvents BTN_AdvDefaults As System.Windows.Forms.Button
-    Friend WithEvents BTN_SameAsParent As RENVEVIAButtonSplit
+    Friend WithEvents BTN_SameAsParent As AFTButtonSplit
     Public WithEvents TXT_NumSegments As System.Windows.Forms.TextBox
     Public WithEvents OPT_Recommended As System.Windows.Forms.RadioButton
     Public WithEvents OPT_UserSpecified As System.Windows.Forms.RadioButton

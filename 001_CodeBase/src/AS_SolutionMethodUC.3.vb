@@ -8,15 +8,15 @@ Partial Friend Class AS_SolutionMethodUC
   Public WithEvents CHK_UseLumpedMethodFirst As System.Windows.Forms.CheckBox
   Public WithEvents CHK_AllowIsothermalPipeOverride As System.Windows.Forms.CheckBox
   Public WithEvents TXT_IsothermalTemperature As System.Windows.Forms.TextBox
-  Public WithEvents CMB_IsothermalTemperatureUnits As CodeBase.RENVEVIAUnitComboBox
-  Public WithEvents CMB_LengthUnits As CodeBase.RENVEVIAUnitComboBox
+  Public WithEvents CMB_IsothermalTemperatureUnits As CodeBase.AFTUnitComboBox
+  Public WithEvents CMB_LengthUnits As CodeBase.AFTUnitComboBox
   Public WithEvents OPT_IncrementType_NumSegment As System.Windows.Forms.RadioButton
   Public WithEvents TXT_LengthSegments As System.Windows.Forms.TextBox
   Public WithEvents TXT_MachIncrement As System.Windows.Forms.TextBox
   Public WithEvents OPT_EnthalpyToleranceType_Absolute As System.Windows.Forms.RadioButton
   Public WithEvents OPT_EnthalpyToleranceType_Relative As System.Windows.Forms.RadioButton
   Public WithEvents TXT_Enthalpy_Tolerance_Relative As System.Windows.Forms.TextBox
-  Public WithEvents CMB_Enthalpy_AbsToleranceUnits As CodeBase.RENVEVIAUnitComboBox
+  Public WithEvents CMB_Enthalpy_AbsToleranceUnits As CodeBase.AFTUnitComboBox
   Public WithEvents OPT_EnthalpyToleranceType_Either As System.Windows.Forms.RadioButton
   Public WithEvents OPT_EnthalpyToleranceType_Both As System.Windows.Forms.RadioButton
   Public WithEvents TXT_Enthalpy_Tolerance_Absolute As System.Windows.Forms.TextBox
@@ -29,12 +29,12 @@ Partial Friend Class AS_SolutionMethodUC
   Public WithEvents TXT_Flowrate_Tolerance_Absolute As System.Windows.Forms.TextBox
   Public WithEvents OPT_FlowToleranceType_Both As System.Windows.Forms.RadioButton
   Public WithEvents OPT_FlowToleranceType_Either As System.Windows.Forms.RadioButton
-  Public WithEvents CMB_Flowrate_AbsToleranceUnits As CodeBase.RENVEVIAUnitComboBox
+  Public WithEvents CMB_Flowrate_AbsToleranceUnits As CodeBase.AFTUnitComboBox
   Public WithEvents TXT_Flowrate_Tolerance_Relative As System.Windows.Forms.TextBox
   Public WithEvents OPT_FlowToleranceType_Relative As System.Windows.Forms.RadioButton
   Public WithEvents OPT_FlowToleranceType_Absolute As System.Windows.Forms.RadioButton
   Public WithEvents CHK_UseExhaustivePressureTolerance As System.Windows.Forms.CheckBox
-  Public WithEvents CMB_Pressure_AbsToleranceUnits As CodeBase.RENVEVIAUnitComboBox
+  Public WithEvents CMB_Pressure_AbsToleranceUnits As CodeBase.AFTUnitComboBox
   Public WithEvents TXT_Pressure_Tolerance_Relative As System.Windows.Forms.TextBox
   Public WithEvents OPT_PressureToleranceType_Relative As System.Windows.Forms.RadioButton
   Public WithEvents OPT_PressureToleranceType_Absolute As System.Windows.Forms.RadioButton
@@ -46,7 +46,7 @@ Partial Friend Class AS_SolutionMethodUC
   Public WithEvents TXT_LocalIterations As System.Windows.Forms.TextBox
   Public WithEvents TXT_MaximumPressureLimit As System.Windows.Forms.TextBox
   Public WithEvents TXT_MinimumPressureLimit As System.Windows.Forms.TextBox
-  Public WithEvents CMB_PressureLimitUnits As CodeBase.RENVEVIAUnitComboBox
+  Public WithEvents CMB_PressureLimitUnits As CodeBase.AFTUnitComboBox
   Public WithEvents TXT_LocalIterationTolerance As System.Windows.Forms.TextBox
   Public WithEvents CMB_LocalIteration As CodeBase.AFTComboBox
   Public WithEvents CMB_MatrixMethod As CodeBase.AFTComboBox
@@ -57,7 +57,7 @@ Partial Friend Class AS_SolutionMethodUC
   Public WithEvents TXT_PressureRelaxation As System.Windows.Forms.TextBox
   Public WithEvents OPT_Relax_Automatic As System.Windows.Forms.RadioButton
   Public WithEvents OPT_Relax_Fixed As System.Windows.Forms.RadioButton
-  Public WithEvents CMB_TemperatureLimitUnits As CodeBase.RENVEVIAUnitComboBox
+  Public WithEvents CMB_TemperatureLimitUnits As CodeBase.AFTUnitComboBox
   Public WithEvents TXT_MinimumTemperatureLimit As System.Windows.Forms.TextBox
   Public WithEvents TXT_MaximumTemperatureLimit As System.Windows.Forms.TextBox
   Public WithEvents CHK_NoEnergyBalance As System.Windows.Forms.CheckBox

@@ -19,7 +19,7 @@ Partial Friend Class AS_SolutionMethodUC
     Public WithEvents LBL_PressureRelaxation As System.Windows.Forms.Label
     Public WithEvents LBL_FlowRelaxation As System.Windows.Forms.Label
     Public WithEvents FRM_Disable As System.Windows.Forms.GroupBox
-    Public WithEvents SSTab_OptimizationSpecific As RENVEVIATabPage
+    Public WithEvents SSTab_OptimizationSpecific As AFTTabPage
     Public WithEvents BTN_AppDefaults As System.Windows.Forms.Button
     Public WithEvents LBL_ReadOnly As System.Windows.Forms.Label
 

@@ -14,8 +14,6 @@ Partial Public Class AdvOptCtrl
 
     Dim LoadFlag As Boolean
 
-    Public WithEvents TAB_Specs As C1.Win.C1Command.C1DockingTab
-    Public WithEvents TAB_GradientMethodControl As C1.Win.C1Command.C1DockingTabPage
     Public WithEvents _FRM_TabFolder_0 As System.Windows.Forms.Panel
     Public WithEvents CMB_DiscretesAroundPenalty As AFTComboBox
     Public WithEvents TXT_PenaltyParameterMultiplier As System.Windows.Forms.TextBox

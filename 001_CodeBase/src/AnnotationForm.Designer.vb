@@ -89,7 +89,7 @@ Partial Class AnnotationForm
     Me.Label1 = New System.Windows.Forms.Label()
     Me.pnlText = New System.Windows.Forms.GroupBox()
     Me.txtLabel = New System.Windows.Forms.TextBox()
-    Me.chkAlign = New Global.CodeBase.RENVEVIAContentAlign()
+    Me.chkAlign = New Global.CodeBase.AFTContentAlign()
     Me.Label3 = New System.Windows.Forms.Label()
     Me.BTN_SelectColor_Text = New System.Windows.Forms.Button()
     Me.BTN_Fonts = New System.Windows.Forms.Button()
@@ -104,7 +104,7 @@ Partial Class AnnotationForm
     Me.CHK_ShowLine = New System.Windows.Forms.CheckBox()
     Me.FRM_Line = New System.Windows.Forms.GroupBox()
     Me.Label6 = New System.Windows.Forms.Label()
-    Me.chkStartPoint = New Global.CodeBase.RENVEVIAContentAlign()
+    Me.chkStartPoint = New Global.CodeBase.AFTContentAlign()
     Me.lblArrowSize = New System.Windows.Forms.Label()
     Me.lblLineWidth = New System.Windows.Forms.Label()
     Me.tbArrowsize = New System.Windows.Forms.TrackBar()
@@ -138,7 +138,7 @@ Partial Class AnnotationForm
     Me.OPT_ShowOnlyIn_Current = New System.Windows.Forms.RadioButton()
     Me.LST_ShowInScenario = New Global.CodeBase.AFTCheckedListBox()
     Me.groupbox1 = New System.Windows.Forms.GroupBox()
-    Me.DiagramAn = New Global.CodeBase.RENVEVIADiagram()
+    Me.DiagramAn = New Global.CodeBase.AFTDiagram()
     Me.Label2 = New System.Windows.Forms.Label()
     Me.BTN_Help = New System.Windows.Forms.Button()
     Me.CMD_UseDefault = New System.Windows.Forms.Button()
@@ -428,7 +428,7 @@ Partial Class AnnotationForm
     '
     'chkAlign
     '
-    Me.chkAlign.RENVEVIAAlignSelectStyle = Global.CodeBase.RENVEVIAContentAlign.RENVEVIAAlignSelectEnum.ContentAlignment
+    Me.chkAlign.AFTAlignSelectStyle = Global.CodeBase.AFTContentAlign.AFTAlignSelectEnum.ContentAlignment
     Me.chkAlign.BackColor = System.Drawing.SystemColors.ButtonShadow
     Me.chkAlign.ButtonColor = System.Drawing.Color.Empty
     Me.chkAlign.ButtonSelectedForeColor = System.Drawing.Color.White
@@ -617,7 +617,7 @@ Partial Class AnnotationForm
     '
     'chkStartPoint
     '
-    Me.chkStartPoint.RENVEVIAAlignSelectStyle = Global.CodeBase.RENVEVIAContentAlign.RENVEVIAAlignSelectEnum.ContentAlignment
+    Me.chkStartPoint.AFTAlignSelectStyle = Global.CodeBase.AFTContentAlign.AFTAlignSelectEnum.ContentAlignment
     Me.chkStartPoint.BackColor = System.Drawing.SystemColors.ButtonShadow
     Me.chkStartPoint.ButtonColor = System.Drawing.Color.Empty
     Me.chkStartPoint.ButtonSelectedForeColor = System.Drawing.Color.White
@@ -1052,7 +1052,7 @@ Partial Class AnnotationForm
     'DiagramAn
     '
     Me.DiagramAn.RENVEVIALastSelection = Nothing
-    Me.DiagramAn.RENVEVIAPipeDrawStyle = Global.CodeBase.RENVEVIADiagram.RENVEVIAPipeDrawStyleEnum.line
+    Me.DiagramAn.AFTPipeDrawStyle = Global.CodeBase.AFTDiagram.AFTPipeDrawStyleEnum.line
     Me.DiagramAn.AllowCopy = False
     Me.DiagramAn.AllowDragOut = False
     Me.DiagramAn.ArrowMoveLarge = 10.0!
@@ -1240,7 +1240,7 @@ Partial Class AnnotationForm
   Friend WithEvents pnlBorder As System.Windows.Forms.GroupBox
   Friend WithEvents pnlText As System.Windows.Forms.GroupBox
   Friend WithEvents groupbox1 As System.Windows.Forms.GroupBox
-  Friend WithEvents DiagramAn As RENVEVIADiagram
+  Friend WithEvents DiagramAn As AFTDiagram
   Friend WithEvents groupbox4 As System.Windows.Forms.GroupBox
   Friend WithEvents lblWidth As System.Windows.Forms.Label
   Friend WithEvents tbWidth As System.Windows.Forms.TrackBar
@@ -1263,11 +1263,11 @@ Partial Class AnnotationForm
   Friend WithEvents rbOrderBottom As System.Windows.Forms.RadioButton
   Friend WithEvents rbOrderTop As System.Windows.Forms.RadioButton
   Public WithEvents Label3 As System.Windows.Forms.Label
-  Friend WithEvents chkAlign As Global.CodeBase.RENVEVIAContentAlign
+  Friend WithEvents chkAlign As Global.CodeBase.AFTContentAlign
   Friend WithEvents Label1 As System.Windows.Forms.Label
   Friend WithEvents Label4 As System.Windows.Forms.Label
   Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
   Friend WithEvents Label5 As System.Windows.Forms.Label
   Friend WithEvents Label6 As System.Windows.Forms.Label
-  Friend WithEvents chkStartPoint As Global.CodeBase.RENVEVIAContentAlign
+  Friend WithEvents chkStartPoint As Global.CodeBase.AFTContentAlign
 End Class

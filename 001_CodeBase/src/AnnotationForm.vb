@@ -170,7 +170,7 @@ Friend Class AnnotationForm
       ' The preview edits a copy, so nothing on the real diagram changes until OK. The line is
       ' copied and assigned on its own, so the SetPoint calls below act on GoAnnot's line.
       GoAnnot = CType(.GoAnnotation.Copy(), AFTDiagramAnnotation)
-      GoAnnot.Line = CType(.GoAnnotation.Line.Copy(), RENVEVIADiagramAnnotationLine)
+      GoAnnot.Line = CType(.GoAnnotation.Line.Copy(), AFTDiagramAnnotationLine)
 
       ' The preview box sits at (32,32) with size 256x160, so its bottom-centre is (32+256/2,
       ' 32+160) = (160,192). The line points below hang from that spot.
@@ -586,14 +586,14 @@ Friend Class AnnotationForm
       TempAnnotObj.GoAnnotation.Resizable = True
       TempAnnotObj.GoAnnotation.Movable = True
       TempAnnotObj.GoAnnotation.Line.lockedalign = CurrentGoAnnotation.Line.lockedalign
-      TempAnnotObj.ImageKeepAspect = CurrentGoAnnotation.RENVEVIAAnnotation.ImageKeepAspect
-      TempAnnotObj.ImageStretch = CurrentGoAnnotation.RENVEVIAAnnotation.ImageStretch
+      TempAnnotObj.ImageKeepAspect = CurrentGoAnnotation.AFTAnnotation.ImageKeepAspect
+      TempAnnotObj.ImageStretch = CurrentGoAnnotation.AFTAnnotation.ImageStretch
       If rbOrderTop.Checked Then
         TempAnnotObj.ZOrder = 0
       Else
         TempAnnotObj.ZOrder = -1
       End If
-      TempAnnotObj.ContentAlignment = CurrentGoAnnotation.RENVEVIAAnnotation.ContentAlignment
+      TempAnnotObj.ContentAlignment = CurrentGoAnnotation.AFTAnnotation.ContentAlignment
       ' The start point chosen in the dialog is what is kept; it replaces the value copied from
       ' CurrentGoAnnotation just above.
       TempAnnotObj.GoAnnotation.Line.lockedalign = CType(chkStartPoint.Value, ContentAlignment)
@@ -688,7 +688,7 @@ Friend Class AnnotationForm
   ''' <summary>
   ''' Only loads the form. Unlike ShowManagerAnnotation, this does not show the dialog.
   ''' </summary>
-  Public Sub ShowAnnotation(ByVal Diagram As RENVEVIADiagram, ByVal Annot As AFTDiagramAnnotation)
+  Public Sub ShowAnnotation(ByVal Diagram As AFTDiagram, ByVal Annot As AFTDiagramAnnotation)
     Dim TempAnnotObj As CAnnotation
 
     LoadStaticInfo()
@@ -882,13 +882,13 @@ Friend Class AnnotationForm
   End Sub
 
   Private Sub txtLabel_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtLabel.KeyPress
-    GoAnnot.RENVEVIAAnnotation.Text = txtLabel.Text
+    GoAnnot.AFTAnnotation.Text = txtLabel.Text
     GoAnnot.Text = txtLabel.Text
     GoAnnot.InvalidateViews()
   End Sub
 
   Private Sub txtLabel_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtLabel.TextChanged
-    GoAnnot.RENVEVIAAnnotation.Text = txtLabel.Text
+    GoAnnot.AFTAnnotation.Text = txtLabel.Text
     GoAnnot.Text = txtLabel.Text
     GoAnnot.InvalidateViews()
   End Sub
@@ -978,21 +978,21 @@ Friend Class AnnotationForm
   End Sub
 
   Private Sub chkStretch_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkStretch.CheckedChanged
-    GoAnnot.RENVEVIAAnnotation.ImageStretch = chkStretch.Checked
+    GoAnnot.AFTAnnotation.ImageStretch = chkStretch.Checked
     DiagramAn.Refresh()
   End Sub
 
   Private Sub chkAspect_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkAspect.CheckedChanged
-    GoAnnot.RENVEVIAAnnotation.ImageKeepAspect = chkAspect.Checked
+    GoAnnot.AFTAnnotation.ImageKeepAspect = chkAspect.Checked
     DiagramAn.Refresh()
   End Sub
 
-  Private Sub chkAlign_ValueChanged(ByVal o As RENVEVIAContentAlign) Handles chkAlign.ValueChanged
-    GoAnnot.RENVEVIAAnnotation.ContentAlignment = CType(chkAlign.Value, ContentAlignment)
+  Private Sub chkAlign_ValueChanged(ByVal o As AFTContentAlign) Handles chkAlign.ValueChanged
+    GoAnnot.AFTAnnotation.ContentAlignment = CType(chkAlign.Value, ContentAlignment)
     DiagramAn.Refresh()
   End Sub
 
-  Private Sub chkStartPoint_ValueChanged(ByVal o As RENVEVIAContentAlign) Handles chkStartPoint.ValueChanged
+  Private Sub chkStartPoint_ValueChanged(ByVal o As AFTContentAlign) Handles chkStartPoint.ValueChanged
     ' The line is realigned at once so the preview follows the new start point.
     GoAnnot.Line.lockedalign = CType(chkStartPoint.Value, ContentAlignment)
     GoAnnot.Line.ALign()

@@ -110,13 +110,13 @@ Friend Class CBookmark
                 InitialBookmarkIndex = mvarCurrentBookmarkIndex
             End If
             HaveCycledOnce = True
-            If mvarBookmarkObjType(SelectedTag) = ObjSelectEnum.ObjSelectJunction Then
+            If mvarBookmarkObjType(SelectedTag) = COMPDATA.objtypesEnum.objtypeJct Then
                 SelectedObjIndex = JctIndexFromTag(mvarBookmarkTag(SelectedTag))
                 If SelectedObjIndex = 0 Then
                     GoTo GetNextTag
                 End If
                 Call SelectObjectGraphics(SelectedObjIndex, SingleSelect)
-            ElseIf mvarBookmarkObjType(SelectedTag) = ObjSelectEnum.ObjSelectPipe Then
+            ElseIf mvarBookmarkObjType(SelectedTag) = COMPDATA.objtypesEnum.objtypePipe Then
                 SelectedObjIndex = PipeIndexFromTag(mvarBookmarkTag(SelectedTag))
                 If SelectedObjIndex = 0 Then
                     GoTo GetNextTag
@@ -163,13 +163,13 @@ GetNextTag:
 
             For BookInd = 1 To mvarNumBookmarks
                 Select Case mvarBookmarkObjType(BookInd)
-                    Case ObjSelectEnum.ObjSelectJunction
+                    Case COMPDATA.objtypesEnum.objtypeJct
                         If Not JctTagRegister.IsTagInCurrentScenario(mvarBookmarkTag(BookInd)) Then
                             GoTo NextInd
                         End If
                         objInd = JctIndexFromTag(mvarBookmarkTag(BookInd))
                         .AFTListAdd(("J" & ToSTR(mvarBookmarkTag(BookInd)) & vbTab & JctObj(objInd).Name), BookInd)
-                    Case ObjSelectEnum.ObjSelectPipe
+                    Case COMPDATA.objtypesEnum.objtypePipe
                         If Not PipeTagRegister.IsTagInCurrentScenario(mvarBookmarkTag(BookInd)) Then
                             GoTo NextInd
                         End If
@@ -307,7 +307,7 @@ NextInd:
         End If
         FldLen = 0
         ErrLocation = ""
-        SepType = sepTypeEnum.CommaSep
+        SepType = sepTypeEnum.SepTypeComma
 
         ClearAllBookmarks()
         GetInputLine("NumberOfBookmarks", FldLen, InString, ErrLocation)

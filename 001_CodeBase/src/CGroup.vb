@@ -54,6 +54,7 @@ Friend Class CGroup
         grouptypeMaxCostCVMaterial      ' 6
         grouptypeMaxCostCVInstall       ' 7
         grouptypeMaxCostCVMaint         ' 8
+        MultipleValues = -1             ' no one type: every group is listed
     End Enum
 
     Public Sub FindExtremeLocations_DEAD()

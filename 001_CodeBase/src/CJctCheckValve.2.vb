@@ -5,6 +5,22 @@ Imports C1.Win.C1FlexGrid.Classic
 
 Partial Friend Class CJctCheckValve
 
+    ' Sizing and cost levels of OptimizeFlag (GlobalMod.optlevelEnum).
+    Private Enum enumOptLevel
+        optLevelNotSupported = optlevelEnum.optlevelJctNA
+        optSys_Energy_Level = optlevelEnum.optlevelCostInObjective
+        optNone = optlevelEnum.optlevelNone
+        optJntDir_Only = optlevelEnum.optlevelCostReportOnly
+    End Enum
+
+    ' Loss models of the check valve (LossType).
+    Private Enum checkvalvelossEnum
+        checkvalvelossCurve = 0
+        checkvalvelossCv = 1
+        checkvalvelossKv = 2
+        checkvalvelossK = 3
+    End Enum
+
 	'==========================
 	'common junction data
 	'==========================

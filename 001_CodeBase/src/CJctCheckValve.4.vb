@@ -5,6 +5,91 @@ Imports System.Math
 Imports EpanetCommon
 Partial Friend Class CJctCheckValve
 
+    ' Pressure kinds (0 is a head).
+    Private Enum ePressureType
+        Head = 0
+    End Enum
+
+    ' Transient data sets (TransientData index).
+    Private Enum eTransientVariables
+        HeadData = 0
+        FlowData = 1
+    End Enum
+
+    ' Pipe end at which a grade is read.
+    Private Enum eHGrade
+        Downstream = 2
+    End Enum
+
+    ' Transient special conditions (0 is none).
+    Private Enum modTransientSpecialConditions
+        CalculatedOff = 1
+        IgnoreTransient = 2
+    End Enum
+
+    ' Curve fit kinds, as GlobalMod.curvefittypeEnums.
+    Private Enum modCurveType
+        Polynomial = curvefittypeEnums.curvefittypePolynomial
+        ZeroX = curvefittypeEnums.curvefittypeConstant
+        XY = curvefittypeEnums.curvefittypeXYInterpolation
+    End Enum
+
+    ' Sizing and cost levels of OptimizeFlag (GlobalMod.optlevelEnum).
+    Private Enum eOptimizeFlag
+        Sized = optlevelEnum.optlevelDiscrete
+        CostInOptimization = optlevelEnum.optlevelCostInObjective
+        CostReportOnly = optlevelEnum.optlevelCostReportOnly
+    End Enum
+
+    ' Flow kinds of a loss curve, as GlobalMod.FlowTypeEnum.
+    Private Enum modFlowType
+        Volumetric = FlowTypeEnum.TYPE_VOLFLOW
+        Mass = FlowTypeEnum.TYPE_MASSFLOW
+        Velocity = FlowTypeEnum.TYPE_VELOCITY
+        ReynoldsNumber = FlowTypeEnum.TYPE_REYNOLDS
+    End Enum
+
+    ' Base area choices of the check valve.
+    Private Enum modAreaType
+        Explicit = 0
+        Calculated = 1
+        UsePipeArea = 2
+        AtJunction = 3
+        UseReducedPipeArea = 4
+        AtJunctionReduced = 5
+    End Enum
+
+    ' Loss models of the check valve (LossType).
+    Private Enum modLossType
+        UserConstant = 0
+        KvUserConstant = 1
+        KConstant = 2
+        KVariable = 3
+        ReturnedCurve = 4
+    End Enum
+
+    ' Master-default parameter numbers of the check valve data.
+    Private Enum MDVConst
+        I_RESTRICTEDAREA = 1
+        I_LOSSCOEFF = 2
+        I_LOSSVALUE = 3
+        I_VALVEINERTIA = 4
+        I_ID = 5
+        I_PRESSUREFLOW = 6
+        I_RESULTS = 7
+        I_REFDENSITY = 8
+        I_AREATYPE = 9
+        I_DELTAPRES = 10
+        I_OPTCODE = 11
+        I_OPTSELECTION = 12
+        I_TRANS_HEAD = 13
+        I_TRANS_FLOW = 14
+        I_ABS_VALS = 15
+        I_TRAN_LABEL = 16
+        I_CLOSEVELOCITY = 17
+        I_OPENINTRANS = 18
+    End Enum
+
     ' These variables are used to handle unit types, length
     ' Velocity, Flow etc....
 

@@ -1,6 +1,38 @@
 Option Explicit On
 Partial Friend Class CJctCheckValve
 
+    ' How a loss curve is evaluated.
+    Private Enum ValveLossCalcTypeENum
+        ctOrificeCurveFit = 0
+        ctXYInterpolatedCurveFit = 1
+    End Enum
+
+    ' Special conditions (SpecialCondition).
+    Private Enum otJCTSpecialConditionEnum
+        otSetSteady = 0
+        otFailClosed = 1
+        otFailOpenFromInput = 2
+    End Enum
+
+    ' Loss models of the check valve (LossType): Cv 0, K 1, Kv 7.
+    Private Enum otCheckValveLossTypeEnum
+        otConstLossType = 0
+        otKvLossType = 7
+        otKLossType = 1
+        otVariableCvLossType = 2
+        otVariableKvLossType = 3
+    End Enum
+
+    ' Base area choices, as GlobalMod.BaseAreaTypeEnum.
+    Private Enum valveAreaType
+        valveAreaType = BaseAreaTypeEnum.baseareaUserArea
+        valveDiamType = BaseAreaTypeEnum.baseareaUserDiameter
+        valveUpstreamPipe = BaseAreaTypeEnum.baseareaUpstream
+        valveDownstremPipe = BaseAreaTypeEnum.baseareaDownstream
+        valveUpstreamPipeReduced = BaseAreaTypeEnum.baseareaUpstreamReduced
+        valveDownStreamPipeReduced = BaseAreaTypeEnum.baseareaDownstreamReduced
+    End Enum
+
     Public ValveType As Integer
     Private mvarLossType As Integer
     Public PressureType As Integer
@@ -555,13 +587,6 @@ Partial Friend Class CJctCheckValve
             If Index > 0 And Index <= mvarNumMDParameters Then
                 MDParam = mvarMDParameters(Index)
             End If
-        End Get
-    End Property
-
-    Public ReadOnly Property TransientData(ByVal Index As Integer) As CRawDataSet
-        Get
-            ' Index is not range checked here.
-            TransientData = mvarTransientData(Index)
         End Get
     End Property
 

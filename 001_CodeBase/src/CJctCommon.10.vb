@@ -5,6 +5,26 @@ Imports C1.Win.C1FlexGrid
 
 Partial Friend Class CJctCommon
 
+    ' Master-default parameter numbers of the data every junction has.
+    Private Enum CompMDParams
+        mdNAME = 1
+        mdOBJECT_DEFINED = 2
+        mdELEVATION = 3
+        mdOUTLET_ELEVATION = 4
+        mdDESIGN_FACT = 5
+        mdINIT_PRES = 6
+        mdINIT_TEMP = 7
+        mdCONNECTED_PIPES = 8
+        mdDB_SOURCE = 9
+        mdBRCH_SPECIAL_COND = 10
+        mdSUPPRESS_ALERTS = 11
+        mdSHOW_NUMNAME = 12
+        mdSHOW_WORKSPACE = 13
+        mdSHOW_OUTPUT = 14
+        mdSHOW_VISUALREPORT = 15
+        mdNUM_ALERTS = 16
+    End Enum
+
     Public Sub LoadMDHeader(ByRef LocalJctType As Integer, ByRef LocalGrid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic)
         'Description:  Initializes the passed local grid so that it can contain
         '              the jct parameter descriptions for the passed jct type.

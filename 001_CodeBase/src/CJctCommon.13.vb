@@ -6,6 +6,16 @@ Imports System.IO
 
 Partial Friend Class CJctCommon
 
+    ' Junction types (JctType numbers) read here; the last four are types this program does not have.
+    Private Enum jctTypeEnum
+        jctTypeValve = JunctionTypeEnum.VALVE
+        jctTypeReliefValve = JunctionTypeEnum.RELIEF_VALVE
+        jctTypeBlank = JunctionTypeEnum.MaxJctType + 1
+        jctTypeLabeledIconOnly = JunctionTypeEnum.MaxJctType + 2
+        jctTypeSectionValve = JunctionTypeEnum.MaxJctType + 3
+        jctTypeSprinklerHead = JunctionTypeEnum.MaxJctType + 4
+    End Enum
+
 #Region "Public Methods and Properties"
     'This sub reads and modifies an ASCII data file read into memory as a single string
     Public Sub ParseData(ByRef DataString As String, Optional ByRef CommonJctDataOnly As Boolean = False, Optional ByRef OrigFileAppNum As appNumbers = appNumbers.appNumberCurrent, Optional ByRef OrigFileVer As Single = 0, Optional ByVal OrigJctType As Integer = -1)

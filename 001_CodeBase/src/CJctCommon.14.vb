@@ -129,12 +129,12 @@ LinkGoPipes:
 				If Not Me.GoJunction.Port.ContainsLink(PipeJunct) Then
 					Me.GoJunction.Port.AddDestinationLink(PipeJunct)
 				End If
-				PipeJunct.RENVEVIASnapToGrid(FORMWorkspace.DiagramWS)
+				PipeJunct.AFTSnapToGrid(FORMWorkspace.DiagramWS)
 			ElseIf PipeNumber > 0 Then
 				If Not Me.GoJunction.Port.ContainsLink(PipeJunct) Then
 					Me.GoJunction.Port.AddSourceLink(PipeJunct)
 				End If
-				PipeJunct.RENVEVIASnapToGrid(FORMWorkspace.DiagramWS)
+				PipeJunct.AFTSnapToGrid(FORMWorkspace.DiagramWS)
 			End If
 		Next
 	End Function

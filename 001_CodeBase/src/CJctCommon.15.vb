@@ -1,5 +1,12 @@
 Partial Class CJctCommon
 
+    ' Junction types whose transient counters are reset here (JctType numbers).
+    Private Enum ComponentTypeEnum
+        ComponentTypeValve = JunctionTypeEnum.VALVE
+        ComponentTypePump = JunctionTypeEnum.PUMP
+        ComponentTypeSurgeTank = JunctionTypeEnum.SURGE_TANK
+    End Enum
+
 
     ''' <summary>
     ''' Restores results from one comma-separated record. Each Get call advances ArchiveStringCount,

@@ -120,12 +120,12 @@ Partial Friend Class CJctCommon
     End Property
     Public ReadOnly Property AbsoluteLabelX() As Single
         Get
-            AbsoluteLabelX = GoJunction.AFTLabel.Left
+            AbsoluteLabelX = GoJunction.RENVEVIALabel.Left
         End Get
     End Property
     Public ReadOnly Property AbsoluteLabelY() As Single
         Get
-            AbsoluteLabelY = GoJunction.AFTLabel.Top
+            AbsoluteLabelY = GoJunction.RENVEVIALabel.Top
         End Get
     End Property
     Public ReadOnly Property OptLinking() As Object

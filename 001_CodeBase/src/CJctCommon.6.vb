@@ -2,6 +2,11 @@ Option Strict Off
 Option Explicit On
 Partial Friend Class CJctCommon
 
+    ' Valve loss types (LossType) given as a flow coefficient: Cv is 0; a known CdA is a loss type
+    ' no valve of this program has.
+    Private Const valveLossTypeKnownCv As Integer = 0
+    Private Const valveLossTypeKnownCdA As Integer = -2
+
     Public Function SpecialSymbolsExist() As Boolean
 
         Dim TransientConditions As Boolean
@@ -97,7 +102,7 @@ Partial Friend Class CJctCommon
             ' Only valves, check valves and relief valves whose loss is given as a known CdA or Cv
             ' get a recomputed value. Every other junction type or loss type falls back to the
             ' stored solver value.
-            If Me.JctType = jctTypeValve Then
+            If Me.JctType = JunctionTypeEnum.VALVE Then
                 If Me.JValve.LossType = valveLossTypeKnownCdA Then
                     ReturnDefined = True
                     ReturnCd_A = Me.JValve.LossValue(diaChangeEnum.diaInput)
@@ -114,7 +119,7 @@ Partial Friend Class CJctCommon
                 Else
                     ReturnDefined = False
                 End If
-            ElseIf Me.JctType = jctTypeCheckValve Then
+            ElseIf Me.JctType = JunctionTypeEnum.CHECK_VALVE Then
                 If Me.JCheckValve.LossType = valveLossTypeKnownCdA Then
                     ReturnDefined = True
                     ReturnCd_A = Me.JCheckValve.LossValue(diaChangeEnum.diaInput)
@@ -129,7 +134,7 @@ Partial Friend Class CJctCommon
                 Else
                     ReturnDefined = False
                 End If
-            ElseIf Me.JctType = jctTypePressureReliefValve Then
+            ElseIf Me.JctType = JunctionTypeEnum.RELIEF_VALVE Then
                 If Me.JReliefValve.LossType = valveLossTypeKnownCdA Then
                     ReturnDefined = True
                     ReturnCd_A = Me.JReliefValve.LossValue(diaChangeEnum.diaInput)
@@ -240,19 +245,19 @@ Partial Friend Class CJctCommon
 
         Dim JctAllowsInputData As Boolean
 
-        If Me.JctType = jctTypeValve Then
+        If Me.JctType = JunctionTypeEnum.VALVE Then
             If Me.JValve.LossType = valveLossTypeKnownCdA Or Me.JValve.LossType = valveLossTypeKnownCv Then
                 JctAllowsInputData = True
             Else
                 JctAllowsInputData = False
             End If
-        ElseIf Me.JctType = jctTypeCheckValve Then
+        ElseIf Me.JctType = JunctionTypeEnum.CHECK_VALVE Then
             If Me.JCheckValve.LossType = valveLossTypeKnownCdA Or Me.JCheckValve.LossType = valveLossTypeKnownCv Then
                 JctAllowsInputData = True
             Else
                 JctAllowsInputData = False
             End If
-        ElseIf Me.JctType = jctTypePressureReliefValve Then
+        ElseIf Me.JctType = JunctionTypeEnum.RELIEF_VALVE Then
             If Me.JReliefValve.LossType = valveLossTypeKnownCdA Or Me.JReliefValve.LossType = valveLossTypeKnownCv Then
                 JctAllowsInputData = True
             Else
@@ -400,10 +405,10 @@ Partial Friend Class CJctCommon
         If EXE_Mode Then On Error Resume Next
 
         Select Case Me.JctType
-            Case jctTypeValve, jctTypeCheckValve, jctTypePressureReliefValve, jctTypeControlValve
+            Case JunctionTypeEnum.VALVE, JunctionTypeEnum.CHECK_VALVE, JunctionTypeEnum.RELIEF_VALVE, JunctionTypeEnum.CONTROL_VALVE
                 iVal = mvarInternalType.ValveState
 
-            Case jctTypePump
+            Case JunctionTypeEnum.PUMP
                 iVal = mvarInternalType.PumpState
 
 
@@ -483,10 +488,10 @@ Partial Friend Class CJctCommon
 
         ' Other junction types ignore the requested state without error.
         Select Case Me.JctType
-            Case jctTypeValve, jctTypeCheckValve, jctTypePressureReliefValve, jctTypeControlValve
+            Case JunctionTypeEnum.VALVE, JunctionTypeEnum.CHECK_VALVE, JunctionTypeEnum.RELIEF_VALVE, JunctionTypeEnum.CONTROL_VALVE
                 mvarInternalType.ValveState = StateValue
 
-            Case jctTypePump
+            Case JunctionTypeEnum.PUMP
                 mvarInternalType.PumpState = StateValue
 
         End Select
@@ -592,7 +597,7 @@ Partial Friend Class CJctCommon
 
 
             ' A submerged pump reports the end-2 elevation for every connected pipe.
-            Case jctTypePump
+            Case JunctionTypeEnum.PUMP
                 'See if the pump is submerged
                 If JPump.SubmergedPump Then
                     PipeElevationFeet = JctElevation(2)

@@ -7,6 +7,55 @@ Imports RENVEVIACompDataDRI
 
 Partial Friend Class CJctCommon
 
+    ' Master-default parameter numbers of the common junction data (as CompMDParams).
+    Private Enum eMDType
+        Name = CompMDParams.mdNAME
+        Defined = CompMDParams.mdOBJECT_DEFINED
+        Elevation = CompMDParams.mdELEVATION
+        LessDF = CompMDParams.mdDESIGN_FACT
+        InitPres = CompMDParams.mdINIT_PRES
+        InitTemp = CompMDParams.mdINIT_TEMP
+        ConPipes = CompMDParams.mdCONNECTED_PIPES
+        SourceDB = CompMDParams.mdDB_SOURCE
+        SpecialCondition = CompMDParams.mdBRCH_SPECIAL_COND
+        LabelFormat = CompMDParams.mdSHOW_NUMNAME
+        WKSPVisable = CompMDParams.mdSHOW_WORKSPACE
+        OutputVisable = CompMDParams.mdSHOW_OUTPUT
+        VRVisable = CompMDParams.mdSHOW_VISUALREPORT
+        NumAlerts = CompMDParams.mdNUM_ALERTS
+    End Enum
+
+    ' Special condition of a junction (SpecialCondition).
+    Private Enum eJunctionCondition
+        Unknown = -1
+        None = 0
+        Closed = 1
+        Open = 2
+        Pipe1Closed = 3
+        Pipe2Closed = 4
+    End Enum
+
+    ' What the workspace label shows (LabelFormat).
+    Private Enum eNameNumDisplay
+        None = 0
+        Number = 1
+        Name = 2
+        NumberAndName = 3
+    End Enum
+
+    ' Bits of ShowOnVR.
+    Private Enum eDispNames
+        Junction = 0
+        Number = 1
+        Name = 2
+        Data = 3
+    End Enum
+
+    ' ComplexityLevel: below Simple every item is offered.
+    Private Enum eCompLevel
+        Simple = 1
+    End Enum
+
     Public Function BuildMDParams(ByRef LocalJctType As Integer) As String
 
         'builds and returns list of MD Params (grid fill routine calls this)

@@ -281,7 +281,7 @@ Partial Friend Class CJctCommon
         End Get
         Set(ByVal Value As Boolean)
             mGoJunction.Image.Movable = Not Value
-            mGoJunction.AFTLabel.Movable = Not Value
+            mGoJunction.RENVEVIALabel.Movable = Not Value
         End Set
     End Property
 
@@ -291,7 +291,7 @@ Partial Friend Class CJctCommon
     ''' </summary>
     Public Property LabelX() As Single
         Get
-            Return GoJunction.AFTLabel.Left - GoJunction.Image.Left
+            Return GoJunction.RENVEVIALabel.Left - GoJunction.Image.Left
         End Get
         Set(ByVal Value As Single)
             ' Moving the label can shift the junction's center. When the junction is not in a
@@ -299,7 +299,7 @@ Partial Friend Class CJctCommon
             Dim Temp1, Temp2 As Single
             Temp1 = CenterX
             Temp2 = CenterY
-            GoJunction.AFTLabel.Left = GoJunction.Image.Left + Value
+            GoJunction.RENVEVIALabel.Left = GoJunction.Image.Left + Value
             If mGoJunction.View Is Nothing Then
                 CenterX = Temp1
                 CenterY = Temp2
@@ -312,13 +312,13 @@ Partial Friend Class CJctCommon
     ''' </summary>
     Public Property LabelY() As Single
         Get
-            Return GoJunction.AFTLabel.Top - GoJunction.Image.Top
+            Return GoJunction.RENVEVIALabel.Top - GoJunction.Image.Top
         End Get
         Set(ByVal Value As Single)
             Dim Temp1, Temp2 As Single
             Temp1 = CenterX
             Temp2 = CenterY
-            GoJunction.AFTLabel.Top = GoJunction.Image.Top + Value
+            GoJunction.RENVEVIALabel.Top = GoJunction.Image.Top + Value
             If mGoJunction.View Is Nothing Then
                 CenterX = Temp1
                 CenterY = Temp2
@@ -365,10 +365,10 @@ Partial Friend Class CJctCommon
 
     Public Property LabelText() As String
         Get
-            LabelText = GoJunction.AFTLabel.Text
+            LabelText = GoJunction.RENVEVIALabel.Text
         End Get
         Set(ByVal Value As String)
-            GoJunction.AFTLabel.Text = Value
+            GoJunction.RENVEVIALabel.Text = Value
         End Set
     End Property
 

@@ -9,6 +9,12 @@ Imports C1.Win.C1FlexGrid.Classic
 
 Partial Friend Class CJctCommon
 
+    ' How a global junction edit may change junction types.
+    Private Enum GlobalJctChangeTypeEnum
+        ChangeAnyJunctionType = 0
+        ChangeAnyJunctionTypeForceEntity = 1
+    End Enum
+
     ''' <summary>
     ''' This copies each ticked row's property from SourceJct onto this junction. Rows are
     ''' identified by RowData, and the tick sits in column 1. GlobalJctChangeType only affects the
@@ -68,7 +74,7 @@ Partial Friend Class CJctCommon
         ' pump keeps whatever configuration the update left.
         If CustomChecked Then
             'remove junction from custom component
-            If SourceJct.JctType = JunctionTypeEnum.CPUMP Then
+            If SourceJct.JctType = JunctionTypeEnum.PUMP Then
                 OldConfiguration = SourceJct.JPump.CurrentConfig
             End If
             ' Only slot 1 of SaveItems is used and slot 0 is ignored. The count of 1 passed to
@@ -78,7 +84,7 @@ Partial Friend Class CJctCommon
             CustomName = SourceJct.CustomName
             'add to custom component
             UpdateCustomJcts(CustomIndex, 1, SaveItems, False, False)
-            If SourceJct.JctType = JunctionTypeEnum.CPUMP Then
+            If SourceJct.JctType = JunctionTypeEnum.PUMP Then
                 If OldConfiguration <= SourceJct.JPump.NumConfigs Then SourceJct.JPump.CurrentConfig = OldConfiguration
             End If
         End If
@@ -122,7 +128,7 @@ Partial Friend Class CJctCommon
                         Case CJctCommon.jctcomlistItems.jctcomlistElevationOut
                             ' Loss junctions have no outlet elevation, so nothing is copied for
                             ' them.
-                            If SourceJct.JctType = JunctionTypeEnum.CLOSSJCT Then
+                            If SourceJct.JctType = JunctionTypeEnum.GENCOMP Then
                             Else
                                 SecondElevationUsed = .SecondElevationUsed
                                 ElevationOut = .ElevationOut
@@ -136,7 +142,7 @@ Partial Friend Class CJctCommon
                                 End If
                             End If
                         Case CJctCommon.jctcomlistItems.jctcomlistUseInElev
-                            If SourceJct.JctType = JunctionTypeEnum.CLOSSJCT Then
+                            If SourceJct.JctType = JunctionTypeEnum.GENCOMP Then
                             Else
                                 SecondElevationUsed = .SecondElevationUsed
                                 ElevationOut = Elevation
@@ -147,14 +153,14 @@ Partial Friend Class CJctCommon
                             ' nothing.
                             Select Case GlobalJctChangeType
                                 Case GlobalJctChangeTypeEnum.ChangeAnyJunctionType
-                                    If JctType <> JunctionTypeEnum.CPUMP Then DesignFactor = .DesignFactor
+                                    If JctType <> JunctionTypeEnum.PUMP Then DesignFactor = .DesignFactor
                                 Case GlobalJctChangeTypeEnum.ChangeAnyJunctionTypeForceEntity
                                     DesignFactor = .DesignFactor
                             End Select
                         Case CJctCommon.jctcomlistItems.jctcomlistInitialPressure
                             ' Loss junction and bend sources have no initial conditions to copy,
                             ' so the row is skipped for them.
-                            If SourceJct.JctType = JunctionTypeEnum.CLOSSJCT Or SourceJct.JctType = JunctionTypeEnum.CBEND Then
+                            If SourceJct.JctType = JunctionTypeEnum.GENCOMP Or SourceJct.JctType = JunctionTypeEnum.ELBOW Then
                             Else
                                 Select Case GetGEJctGridComboListEnum(geJctInitialPressureComboText)
                                     Case jctInitialPressureComputeElevation
@@ -172,7 +178,7 @@ Partial Friend Class CJctCommon
                                 End Select
                             End If
                         Case CJctCommon.jctcomlistItems.jctcomlistInitialTemp
-                            If SourceJct.JctType = JunctionTypeEnum.CLOSSJCT Or SourceJct.JctType = JunctionTypeEnum.CBEND Then
+                            If SourceJct.JctType = JunctionTypeEnum.GENCOMP Or SourceJct.JctType = JunctionTypeEnum.ELBOW Then
                             Else
                                 Select Case GetGEJctGridComboListEnum(geJctInitialTemperatureComboText)
                                     Case jctInitialTemperatureComputeUsingHeatExchange
@@ -394,9 +400,9 @@ Partial Friend Class CJctCommon
                             Next ObjectIndex
                         Case CJctCommon.jctcomlistItems.jctcomlistMaxGroupMaterial
                             Select Case JctType
-                                Case JunctionTypeEnum.CPUMP
+                                Case JunctionTypeEnum.PUMP
                                     GroupIndex = WkspGroups.GetGroupNameIndex(.GetMaxCostGroup(optobjCostTypeEnum.optobjCostTypeMaterial), CGroup.grouptypeEnum.grouptypeMaxCostPumpMaterial)
-                                Case JunctionTypeEnum.CCKVLV
+                                Case JunctionTypeEnum.CHECK_VALVE
                                     GroupIndex = WkspGroups.GetGroupNameIndex(.GetMaxCostGroup(optobjCostTypeEnum.optobjCostTypeMaterial), CGroup.grouptypeEnum.grouptypeMaxCostCVMaterial)
                                 Case Else
                                     GroupIndex = 0
@@ -414,9 +420,9 @@ Partial Friend Class CJctCommon
                             End If
                         Case CJctCommon.jctcomlistItems.jctcomlistMaxGroupInstallation
                             Select Case JctType
-                                Case JunctionTypeEnum.CPUMP
+                                Case JunctionTypeEnum.PUMP
                                     GroupIndex = WkspGroups.GetGroupNameIndex(.GetMaxCostGroup(optobjCostTypeEnum.optobjCostTypeInstallation), CGroup.grouptypeEnum.grouptypeMaxCostPumpInstall)
-                                Case JunctionTypeEnum.CCKVLV
+                                Case JunctionTypeEnum.CHECK_VALVE
                                     GroupIndex = WkspGroups.GetGroupNameIndex(.GetMaxCostGroup(optobjCostTypeEnum.optobjCostTypeInstallation), CGroup.grouptypeEnum.grouptypeMaxCostCVInstall)
                                 Case Else
                                     GroupIndex = 0
@@ -429,9 +435,9 @@ Partial Friend Class CJctCommon
                             End If
                         Case CJctCommon.jctcomlistItems.jctcomlistMaxGroupMaintenance
                             Select Case JctType
-                                Case JunctionTypeEnum.CPUMP
+                                Case JunctionTypeEnum.PUMP
                                     GroupIndex = WkspGroups.GetGroupNameIndex(.GetMaxCostGroup(optobjCostTypeEnum.optobjCostTypeMaintenance), CGroup.grouptypeEnum.grouptypeMaxCostPumpMaint)
-                                Case JunctionTypeEnum.CCKVLV
+                                Case JunctionTypeEnum.CHECK_VALVE
                                     GroupIndex = WkspGroups.GetGroupNameIndex(.GetMaxCostGroup(optobjCostTypeEnum.optobjCostTypeMaintenance), CGroup.grouptypeEnum.grouptypeMaxCostCVMaint)
                                 Case Else
                                     GroupIndex = 0

@@ -7,6 +7,48 @@ Imports DevExpress.XtraBars
 
 Partial Friend Class CJctControlValve
 
+    ' Valve types (ValveType): pressure reducing (PRV), pressure sustaining (PSV), flow control
+    ' (FCV) and pressure drop control (PDCV).
+    Private Const ACTIVESTEADYVALVE As Integer = 0
+    Private Const ACTIVETHROTTLEVALVE As Integer = 1
+    Private Const ACTIVECONTROLVALVE As Integer = 2
+    Private Const ACTIVEPRESSUREREDUCINGVALVE As Integer = 3
+
+    ' Control types (ControlType): a flow control valve holds volumetric (0) or mass (1) flow; the
+    ' pressure valves hold a pressure (1).
+    Private Const FLOW_BASED As Integer = 0
+    Private Const FLMASSFLOW_BASED As Integer = 1
+    Private Const PRESS_BASED As Integer = 1
+
+    ' Loss types (LossType): Cv, K factor and Kv.
+    Private Const KCVTABLE As Integer = 0
+    Private Const K_FACTOR As Integer = 1
+    Private Const KVTABLE As Integer = 7
+
+    ' Ends of the valve (pipe connection 1 is upstream, 2 downstream) and the side getDensity reads.
+    Private Const UPSTREAM_JUNCTION_NODE As Integer = 1
+    Private Const DOWNSTREAM_JUNCTION_NODE As Integer = 2
+    Private Const DENSITY_EITHER As Integer = 0
+    Private Const DENSITY_UPSTREAM As Integer = 1
+    Private Const DENSITY_DOWNSTREAM As Integer = 2
+
+    ' Failure actions: 0 opens the valve, any other value closes it.
+    Private Const ALLOW_FLOW As Integer = 0
+    Private Const BLOCK_FLOW As Integer = 1
+
+    ' Special conditions (SpecialCondition, TransientSpecialCondition).
+    Private Const NO_SPECIAL_CONDITION As Integer = 0
+    Private Const ALWAYS_CLOSED_NEVER_FAIL As Integer = 1
+    Private Const ALWAYS_OPEN_NEVER_FAIL As Integer = 2
+    Private Const TRANS_VALVE_NO_SPECIAL_CONDITION As Integer = 0
+
+    ' Transient start (AbsoluteTime): 0 the simulation start time, 1 elapsed time from zero.
+    Private Const ABSOLUTE_TIME As Integer = 0
+    Private Const ELAPSED_TIME As Integer = 1
+
+    Private Const NO_GSC_SET As Integer = 0
+    Private Const UNITS_TIME As Integer = TIME_UNITS
+
 
     'after failure
     Public Sub SetupInitialSolverData(ByRef SolverType As analysisTypeEnum)
@@ -568,7 +610,7 @@ Partial Friend Class CJctControlValve
     ''' Reduced types read the same fields as their unreduced ones. With no argument the solver copy
     ''' is returned.
     ''' </summary>
-    Public Default ReadOnly Property FlowControlVolFlow(Optional ByVal DataType As diaChangeEnum = diaChangeEnum.diaSolver) As Single
+    Public ReadOnly Property FlowControlVolFlow(Optional ByVal DataType As diaChangeEnum = diaChangeEnum.diaSolver) As Single
         Get
 
             Select Case DataType

@@ -2,6 +2,29 @@ Option Strict Off
 Option Explicit On
 
 Partial Friend Class CJctControlValve
+
+	' Codes of this junction's rows in the global edit grid (the RowData of each row).
+	Private Enum jctctrlvlvlistItems
+	    jctctrlvlvlistApplyRateLimits = 101
+	    jctctrlvlvlistValveType = 102
+	    jctctrlvlvListControlSetting = 103
+	    jctctrlvlvlistRemoteJct = 104
+	    jctctrlvlvlistAlwaysControl = 105
+	    jctctrlvlvlistCloseType = 106
+	    jctctrlvlvlistFullOpenLoss = 107
+	    jctctrlvlvlistOpenPct = 108
+	    jctctrlvlvlistOptFlag = 109
+	    jctctrlvlvlistOptCVList = 110
+	    jctctrlvlvlistOptConstraint = 111
+	    jctctrlvlvlistFirstTransientData = 112
+	    jctctrlvlvlistSecondTransientData = 113
+	    jctctrlvlvlistOverrideInfo = 114
+	    jctctrlvlvlistTransientSpecialCondition = 115
+	    jctctrlvlvlistRepeatTransient = 116
+	    jctctrlvlvlistAbsoluteTime = 117
+	    jctctrlvlvlistFirstEvent = 118
+	    jctctrlvlvlistSecondEvent = 119
+	End Enum
 	'ValveType = 0 -- Control Valve (Pressure Regulator)
 	'ValveType = 1 -- Pressure Relief Valve
 	'ValveType = 2 -- Pressure Relief and Control Valve

@@ -12,6 +12,37 @@ Imports C1.Win.C1FlexGrid.Classic
 ''' </summary>
 Friend Class CJctFlowKnown
 
+    ' Codes of this junction's rows in the global edit grid (the RowData of each row).
+    Private Const JCTOBJBUTSPCLCONDN As Integer = 101
+    Private Const JCTOBJBUTPOS As Integer = 102
+    Private Const JCTOBJBUTFLOW As Integer = 103
+    Private Const JCTOBJBUTTEMP As Integer = 104
+    Private Const JCTOBJBUTLOSSFCTR As Integer = 105
+    Private Const JCTOBJBUTFLUID As Integer = 106
+    Private Const JCTOBJBUTOPTLVLPIPE As Integer = 107
+    Private Const JCTOBJBUTOPTDB As Integer = 108
+    Private Const JCTOBJBUTFIRSTTR As Integer = 109
+    Private Const JCTOBJBUTSECONDTR As Integer = 110
+    Private Const JCTOBJBUTPCTVALUES As Integer = 111
+    Private Const JCTOBJBUTTRNSLNTSPLCOND As Integer = 112
+    Private Const JCTOBJBUTREPEAT As Integer = 113
+    Private Const JCTOBJBUTTRNSLNTSTRT As Integer = 114
+    Private Const JCTOBJBUTFIRSTEVENT As Integer = 115
+    Private Const JCTOBJBUTSECONDEVENT As Integer = 116
+    Private Const JCTOBJBUTPERIODIC As Integer = 117
+    Private Const JCTOBJBUTSINE As Integer = 118
+    Private Const JCTOBJBUTFREQUENCY As Integer = 119
+    Private Const JCTOBJBUTAMPLITUDE As Integer = 120
+    Private Const JCTOBJBUTREFERENCEPRESSURE As Integer = 121
+
+    ' Sizing and cost levels of OptimizeFlag (GlobalMod.optlevelEnum).
+    Private Const optnlevelCost As Integer = optlevelEnum.optlevelCostReportOnly
+    Private Const optnlevelSizeWithCost As Integer = optlevelEnum.optlevelCostInObjective
+    Private Const optnlevelSizeJunctions As Integer = optlevelEnum.optlevelDiscrete
+
+    Private Const UNIT_TIME As Integer = TIME_UNITS
+    Private Const jctnumFLOWKNOWN As Integer = JunctionTypeEnum.FLOW_KNOWN
+
     ''' <summary>
     ''' 0 is volumetric and 1 mass flow in the transient text. ParseJctTypeData loads 0 as 1, and
     ''' the solver uses only 1.
@@ -1910,7 +1941,7 @@ Friend Class CJctFlowKnown
     ''' </summary>
     Public Sub ParseJctTypeData(ByRef DataString As String, ByRef IPos As Integer, ByRef SepType As Integer, _
                                           ByRef CustomJctDataOnly As Boolean, ByRef DataStringVersion As Integer, ByRef ErrFlag As Integer, _
-                                          Optional ByRef OrigFileAppNum As appNumbers = appNumberCurrent, Optional ByRef ConvertFromVer As Single = 0)
+                                          Optional ByRef OrigFileAppNum As appNumbers = appNumbers.appNumberCurrent, Optional ByRef ConvertFromVer As Single = 0)
 
         If EXE_Mode Then On Error Resume Next
 

@@ -102,7 +102,23 @@ Partial Friend Class CJctHeatExch
 
 #Region "Public Class Variables Declarations"
 
+    'Flags that show the properties that a junction has
+    Public JctCostDBDesc As String 'special sizing descriptor for the junction cost model
+    Public JctHasPipeValues As Boolean 'flag if the junction has pipe values in it
+    Public JctHasRestrictedArea As Boolean
+    Public JctHasCostData As Boolean
+    Public JctHasConstraints As Boolean 'flag is the junction has dynamic data
+    Public JctSupportsSpecialCondition As Boolean
+    Public JctSupportsTransientDataInOutfile As Boolean
+    Public JctSupportsTransientData As Boolean
+    Public JctHasEvents As Boolean 'flag if the junction has events
+    Public JctDirectionalType As Boolean
+    Public JctSupportsReferencePressure As Boolean
+
     'STEADY STATE
+    Public OutputVolFlowAcc As Single 'accumulated volume flow rate
+    Public OutputMassFlowAcc As Single 'accumulated mass flow rate
+    Public OutputEnergyAcc As Single
     Public HeatRateSolver As Single
     Public DischargeTemperatureSolver As Single
     Public TemperatureRiseSolver As Single

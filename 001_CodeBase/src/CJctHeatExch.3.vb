@@ -7,6 +7,18 @@ Imports VB = Microsoft.VisualBasic
 
 Partial Friend Class CJctHeatExch
 
+    ' The same master-default parameter numbers as PI, under the names read here.
+    Private Enum MDParamEnum
+        JCT_MD_HEATEXCH_TYPE = PI.JunctionHeatExType_MDI
+        JCT_MD_HEAT_LOSS_TYPE = PI.JunctionHeatLossModel_MDI
+        JCT_MD_HEAT_LOSS_VALUE = PI.JunctionHeatLoss_MDI
+        JCT_MD_FLOW_OR_PRESSURE_LOSS = PI.JunctionHeatLossInd_MDI
+        JCT_MD_CURVE_FIT_TYPE = PI.JunctionHeatLossConst_MDI
+        JCT_MD_REF_FLOW_DENSITY = PI.JunctionHeatRefDens_MDI
+        JCT_MD_BASE_AREA = PI.JunctionHeatAreaBase_MDI
+        JCT_MD_OPTIMIZE = PI.JunctionAutoSizeLevel_MDI
+    End Enum
+
 #Region "Heat Exchanger Variable Declarations"
 
     '---------------------------------------------------------------------------------

@@ -6,6 +6,30 @@ Imports C1.Win.C1FlexGrid.Classic
 
 Partial Friend Class CJctHeatExch
 
+    ' Master-default parameter numbers of the heat exchanger data.
+    Private Enum PI
+        JunctionHeatExType_MDI = 101
+        JunctionHeatLossModel_MDI = 102
+        JunctionHeatLoss_MDI = 103
+        JunctionHeatRefDens_MDI = 104
+        JunctionHeatLossInd_MDI = 105
+        JunctionHeatLossConst_MDI = 106
+        JunctionHeatAreaBase_MDI = 107
+        JunctionHeatRate_MDI = 108
+        JunctionHeatTDIS_MDI = 109
+        JunctionHeatVariable_MDI = 110
+        JunctionHeatDT_MDI = 111
+        JunctionHeatDH_MDI = 112
+        JunctionHeatTranArea_MDI = 113
+        JunctionHeatOverallU_MDI = 114
+        JunctionHeatFlow2_MDI = 115
+        JunctionHeatTemp2_MDI = 116
+        JunctionHeatCp2_MDI = 117
+        JunctionHeatTranFac_MDI = 118
+        JunctionAutoSizeLevel_MDI = 119
+        JunctionAutoSizeCostDB_MDI = 120
+    End Enum
+
     'Junction type specific Multiple Data Matrix variables
 
     ''' <summary>

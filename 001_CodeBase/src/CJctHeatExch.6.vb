@@ -3,6 +3,27 @@ Option Explicit On
 
 Imports VB = Microsoft.VisualBasic
 Partial Friend Class CJctHeatExch
+
+    ' Sizing and cost levels of OptimizeFlag (GlobalMod.optlevelEnum).
+    Private Enum OptType
+        SizeCost = optlevelEnum.optlevelDiscrete
+        CostOnly = optlevelEnum.optlevelCostReportOnly
+        CostWithDiam = optlevelEnum.optlevelCostInObjective
+    End Enum
+
+    ' Loss models of the heat exchanger (LossType).
+    Private Enum LossTypes
+        LossTypeK = 0
+        LossTypePressureLoss = 1
+        LossTypeCp = 2
+        LossTypeTubeBank = 3
+    End Enum
+
+    ' Status of one line of the junction's property definition.
+    Private Enum PropDefStatusType
+        ReqData = 0
+        OK = 1
+    End Enum
 	
 	'JCTHEATEXCH CLASS PUBLIC VARIABLES
 	

@@ -2,6 +2,58 @@ Imports C1.Win.C1FlexGrid
 
 Partial Friend Class CJctPump
 
+    ' Master-default parameter numbers of the pump data: those the pump's selection list offers
+    ' (eModeDia), then the ones it does not offer.
+    Private Const pumpSPECIAL_CONDITION As Integer = eModeDia.cpSpecCond
+    Private Const pumpPUMP_TYPE As Integer = eModeDia.cpType
+    Private Const pumpDESIGN_FLOW_RATE As Integer = eModeDia.cpQDesign
+    Private Const pumpCIV As Integer = eModeDia.cpCompSet
+    Private Const pumpC As Integer = eModeDia.cpCurvConst
+    Private Const pumpEFF_CURVE As Integer = eModeDia.cpEffConst
+    Private Const pumpADD_PRESS_TYPE As Integer = eModeDia.cpAddedHeadSource
+    Private Const pumpRUNOUT_FLOW_RATE As Integer = eModeDia.cpRunout
+    Private Const pumpSPEED As Integer = eModeDia.cpSpeed
+    Private Const pumpCONTROL_VALUE As Integer = eModeDia.cpControlFlangePressure
+    Private Const pumpCONTROL_ACTIVE As Integer = eModeDia.cpPressureControlType
+    Private Const pumpCOMPRESSION_PROCESS As Integer = eModeDia.cpCompProcess
+    Private Const pumpNOMINAL_EFF As Integer = eModeDia.cpNEffic
+    Private Const pumpUSER_Cdy_Head As Integer = eModeDia.cpUserCH
+    Private Const pumpUSER_Cdy_Flow As Integer = eModeDia.cpUserCQ
+    Private Const pumpUSER_Cdy_Eff As Integer = eModeDia.cpUserCE
+    Private Const pumpSHOW_FIRST_TRANSIENT As Integer = eModeDia.cpFirstTransientCompExists
+    Private Const pumpSHOW_SECOND_TRANSIENT As Integer = eModeDia.cpSecondTransientCompExists
+    Private Const pumpABSOLUTE_DATA As Integer = eModeDia.cpTransientIsAbsolute
+    Private Const pumpREPEAT As Integer = eModeDia.cpTransRepeat
+    Private Const pumpTransientStart As Integer = eModeDia.cpTransientStart
+    Private Const pumpFIRST_EVENT_PTR As Integer = eModeDia.cpTransFirstEvent
+    Private Const pumpSECOND_EVENT_PTR As Integer = eModeDia.cpTransSecondEvent
+    Private Const pumpSIZING As Integer = eModeDia.cpSizingLevel
+    Private Const pumpMinReqSpeed As Integer = eModeDia.cpMinimumSpeed
+    Private Const pumpCommonPipeGroupName As Integer = eModeDia.cpPipingGroup
+    Private Const pumpPOR_SOURCE As Integer = eModeDia.cpPORSettings
+    Private Const pumpAORFlowUnits As Integer = eModeDia.cpAORSettings
+    Private Const pumpBACKWARD As Integer = 201
+    Private Const pumpCHECK As Integer = 202
+    Private Const pumpDERATEMETHOD As Integer = 203
+    Private Const pumpEFF_ADJ_METHOD As Integer = 204
+    Private Const pumpFourQuadrant As Integer = 205
+    Private Const pumpHEAT As Integer = 206
+    Private Const pumpImpellerRATIO As Integer = 207
+    Private Const pumpMAX_DIAMETER As Integer = 208
+    Private Const pumpNOMINAL_NPSH As Integer = 209
+    Private Const pumpNPSH_REF_ELEV As Integer = 210
+    Private Const pumpNUMBER As Integer = 211
+    Private Const pumpPLIST As Integer = 212
+    Private Const pumpREF_DENSITY As Integer = 213
+    Private Const pumpROTATING_INERTIA As Integer = 214
+    Private Const pumpSHAFT_SIZE As Integer = 215
+    Private Const pumpSUBMERGED_INLET_PRESSURE As Integer = 216
+    Private Const pumpSYNCHRONOUS_SPEED As Integer = 217
+    Private Const pumpSeal As Integer = 218
+    Private Const pumpSteadyStatePumpCrv As Integer = 219
+    Private Const pumpTRANSIENTMODEL As Integer = 220
+    Private Const pumpVisCorrection As Integer = 221
+
     ''' <summary>
     ''' Appends the heading cells for one parameter, ParamNum, starting one column past GridCol.
     ''' Each Case adds up to five columns, and some add none when their feature is off. GridCol is
@@ -46,7 +98,7 @@ Partial Friend Class CJctPump
                         .Text = "Flow" & vbCrLf & "Type"
                         CommonControls.SetGridColAlignment(LocalGrid, TextAlignEnum.LeftBottom, GridCol, 1, TextAlignEnum.CenterTop)
                     End If
-                Case pumpCONFIG
+                Case eModeDia.cpCurConfig
                     GridCol = GridCol + 1
                     .Col = GridCol
                     .Text = "Current" & vbCrLf & "Configuration"
@@ -270,7 +322,7 @@ Partial Friend Class CJctPump
                     .Col = GridCol
                     .Text = "Pump" & vbCrLf & "List"
                     CommonControls.SetGridColAlignment(LocalGrid, TextAlignEnum.LeftBottom, GridCol, 1, TextAlignEnum.CenterTop)
-                Case pumpCONSTRAINTS
+                Case eModeDia.cpConstraints
                     GridCol = GridCol + 1
                     .Col = GridCol
                     .Text = "Constraints"

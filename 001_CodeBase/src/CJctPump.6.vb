@@ -1,5 +1,40 @@
 Partial Friend Class CJctPump
 
+	' Master-default parameter numbers of the compressor and fan data.
+	Private Enum eModeDia
+	    cpSpecCond = 101
+	    cpType = 102
+	    cpQDesign = 103
+	    cpCurConfig = 104
+	    cpCompSet = 105
+	    cpCurvConst = 106
+	    cpEffConst = 107
+	    cpAddedHeadSource = 108
+	    cpRunout = 109
+	    cpSpeed = 110
+	    cpControlFlangePressure = 111
+	    cpPressureControlType = 112
+	    cpCompProcess = 113
+	    cpNEffic = 114
+	    cpUserCH = 115
+	    cpUserCQ = 116
+	    cpUserCE = 117
+	    cpFirstTransientCompExists = 118
+	    cpSecondTransientCompExists = 119
+	    cpTransientIsAbsolute = 120
+	    cpTransientCompSpecCond = 121
+	    cpTransRepeat = 122
+	    cpTransientStart = 123
+	    cpTransFirstEvent = 124
+	    cpTransSecondEvent = 125
+	    cpSizingLevel = 126
+	    cpConstraints = 127
+	    cpMinimumSpeed = 128
+	    cpPipingGroup = 129
+	    cpPORSettings = 130
+	    cpAORSettings = 131
+	End Enum
+
 
 #Region "Member Variables"
 

@@ -2,6 +2,17 @@ Option Strict Off
 Option Explicit On
 
 Partial Friend Class CJctReliefValve
+
+    ' Scenario data actions (ActionType of BuildJctTypeScenarioData): 4 adds a scenario; printing
+    ' is an action no caller asks for.
+    Private Enum actionTypeEnum
+        ActionAddScenario = 4
+        ActionPrintScenario = 5
+    End Enum
+
+    ' Status of one line of the property definition: 1 complete, 0 lacking data.
+    Private Const PROP_STATUS_VALID As Integer = 1
+    Private Const PROP_STATUS_INVALID As Integer = 0
 	
 	'DEFINE THE LOCAL COPIES OF CLASS PROPERTIES
 	'================================================================

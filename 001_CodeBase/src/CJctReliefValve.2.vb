@@ -11,6 +11,30 @@ Imports U_Get = Arrow.clsUnitsRENVEVIA.GetUnits
 
 Partial Friend Class CJctReliefValve
 
+    ' Which curve fit is used.
+    Private Enum EN_CurveFunc
+        LastUsedFit = 0
+        MostAccurateFit = 1
+        XYPairs = 2
+    End Enum
+
+    ' What the variable loss data give.
+    Private Enum EN_VariableDataType
+        SetPointCv = 0
+        SetPointKv = 1
+    End Enum
+
+    ' How the relief valve loss is defined.
+    Private Enum EN_HowDefined
+        BasicDefinition = 0
+        BasicDefinitionKv = 1
+        KValue = 2
+        CurveFit = 3
+        XY = 4
+        VariableLinear = 5
+        VariableTable = 6
+    End Enum
+
 #Region " Fill Control Grids "
 
     Function FillJctTypeGrid(ByRef GEGrid As C1FlexGridClassic,

@@ -4,6 +4,23 @@ Option Explicit On
 Imports C1.Win.C1FlexGrid.Classic
 
 Partial Class CJctReliefValve
+
+    ' Opening type that follows variable data.
+    Private Enum jctreliefvalveopeningEnum
+        jctreliefvalveopeningvariable = 2
+    End Enum
+
+    ' Closing type that follows variable data.
+    Private Enum jctreliefvalveclosingEnum
+        jctreliefvalveclosingvariable = 2
+    End Enum
+
+    ' Choices of the constraint cell of the global edit grid.
+    Private Enum jctgridconstraintOptionEnum
+        jctgridOptConstraintsAllThisOne = 0
+        jctgridOptConstraintsThisOneOrAll = 1
+        jctgridOptConstraintsRemoveThisOne = 2
+    End Enum
 	
 	''' <summary>
 	''' Linear search over the 1-based names. It stops at the first exact match and sets

@@ -2,6 +2,16 @@ Option Strict Off
 Option Explicit On
 Partial Friend Class CJctReliefValve
 
+    ' Loss models of the relief valve (LossType).
+    Private Enum ReliefValveLossType
+        lossTypeCustom = 0
+        lossTypeCriticalFlow = 1
+        lossTypeBallVlv1000 = 2
+        lossTypeFixed = 3
+        lossTypeVariableCv = 4
+        lossTypeVariableKv = 5
+    End Enum
+
     Public Function VariableCvKvOK(ByRef Parent As CJctCommon, ByRef msg As String) As Boolean
 
         Dim HeadFt As Single
@@ -86,8 +96,8 @@ Partial Friend Class CJctReliefValve
             '''  (For the variable Cv, Kv option if it does not increase, the
             '''    presumption is that is has lifted the disk and is closed and open
             '''    again.)
-            If (COMPDATA.RawDataManager(DataSetIndex).get_YValue(1, 1) <> 0.0) Then
-                msg = "First " & CvKvStr & " data point must be zero, but is set to: " & CommonStrings.ToSTR(COMPDATA.RawDataManager(DataSetIndex).get_YValue(1, 1))
+            If (COMPDATA.RawDataManager(DataSetIndex).YValue(1, 1) <> 0.0) Then
+                msg = "First " & CvKvStr & " data point must be zero, but is set to: " & CommonStrings.ToSTR(COMPDATA.RawDataManager(DataSetIndex).YValue(1, 1))
                 VariableCvKvOK = False
                 Exit Function
             End If
@@ -98,7 +108,7 @@ Partial Friend Class CJctReliefValve
             HeadIndex = -1
             NumData = COMPDATA.RawDataManager(DataSetIndex).NumDataPoints
             For i = 1 To COMPDATA.RawDataManager(DataSetIndex).NumDataPoints
-                If (COMPDATA.RawDataManager(DataSetIndex).get_YValue(i, 1) > 0.0) Then
+                If (COMPDATA.RawDataManager(DataSetIndex).YValue(i, 1) > 0.0) Then
                     HeadIndex = i - 1
                     Exit For
                 End If
@@ -114,15 +124,15 @@ Partial Friend Class CJctReliefValve
             Select Case PressureType
                 Case 0
                     With COMPDATA.RawDataManager(DataSetIndex)
-                        DxisetPo = .get_XValue(HeadIndex) * UNITS.Convert_To_Feet(PressureUnits)
+                        DxisetPo = .XValue(HeadIndex) * UNITS.Convert_To_Feet(PressureUnits)
                         ' The overpressure is compared with the pressure at the last data point,
                         ' where the flow coefficient is at its maximum.
-                        DxisetPi = .get_XValue(NumData) * UNITS.Convert_To_Feet(PressureUnits)
+                        DxisetPi = .XValue(NumData) * UNITS.Convert_To_Feet(PressureUnits)
                     End With
                 Case 1
                     With COMPDATA.RawDataManager(DataSetIndex)
-                        DxisetPo = UNITS.ConvertPressure(.get_XValue(HeadIndex), PressureUnits, "psid", -1)
-                        DxisetPi = UNITS.ConvertPressure(.get_XValue(NumData), PressureUnits, "psid", -1)
+                        DxisetPo = UNITS.ConvertPressure(.XValue(HeadIndex), PressureUnits, "psid", -1)
+                        DxisetPi = UNITS.ConvertPressure(.XValue(NumData), PressureUnits, "psid", -1)
                     End With
             End Select
 
@@ -153,12 +163,12 @@ Partial Friend Class CJctReliefValve
                 If Balanced Then
                     msg = "Inconsistent data."
                     msg = msg & " Blowdown pressure= " & ToSTR(BlowdownPressure) & " " & BlowdownPressureUnits & "."
-                    msg = msg & " Pressure at " & CvKvStr & "= 0 is " & ToSTR(COMPDATA.RawDataManager(DataSetIndex).get_XValue(HeadIndex)) & " " & PressureUnits & "."
+                    msg = msg & " Pressure at " & CvKvStr & "= 0 is " & ToSTR(COMPDATA.RawDataManager(DataSetIndex).XValue(HeadIndex)) & " " & PressureUnits & "."
                     msg = msg & " These values must be equal."
                 Else
                     msg = "Inconsistent data."
                     msg = msg & " Blowdown pressure difference= " & ToSTR(BlowdownPressure) & " " & BlowdownPressureUnits & "."
-                    msg = msg & " Pressure difference at " & CvKvStr & "= 0 is " & ToSTR(COMPDATA.RawDataManager(DataSetIndex).get_XValue(HeadIndex)) & " " & PressureUnits & "."
+                    msg = msg & " Pressure difference at " & CvKvStr & "= 0 is " & ToSTR(COMPDATA.RawDataManager(DataSetIndex).XValue(HeadIndex)) & " " & PressureUnits & "."
                     msg = msg & " These values must be equal."
                 End If
                 Exit Function
@@ -171,12 +181,12 @@ Partial Friend Class CJctReliefValve
                 If Balanced Then
                     msg = "Inconsistent data."
                     msg = msg & " Overpressure= " & ToSTR(OverPressure) & " " & OverPressureUnits & "."
-                    msg = msg & " Pressure at Max " & CvKvStr & " is " & ToSTR(COMPDATA.RawDataManager(DataSetIndex).get_XValue(NumData)) & " " & PressureUnits & "."
+                    msg = msg & " Pressure at Max " & CvKvStr & " is " & ToSTR(COMPDATA.RawDataManager(DataSetIndex).XValue(NumData)) & " " & PressureUnits & "."
                     msg = msg & " These values must be equal."
                 Else
                     msg = "Inconsistent data."
                     msg = msg & " Overpressure difference= " & ToSTR(OverPressure) & " " & OverPressureUnits & "."
-                    msg = msg & " Pressure difference at Max " & CvKvStr & " is " & ToSTR(COMPDATA.RawDataManager(DataSetIndex).get_XValue(NumData)) & " " & PressureUnits & "."
+                    msg = msg & " Pressure difference at Max " & CvKvStr & " is " & ToSTR(COMPDATA.RawDataManager(DataSetIndex).XValue(NumData)) & " " & PressureUnits & "."
                     msg = msg & " These values must be equal."
                 End If
                 Exit Function
@@ -458,10 +468,10 @@ Partial Friend Class CJctReliefValve
                         Diam1RedFt = IDSolver
                         Diam1Ft = IDSolver
                         If JctObj(ParentIndex).NumberOfPipes >= 1 Then
-                            tempPipeIndex = WORKMOD.PipeIndexFromTag(JctObj(ParentJctIndex).get_PipeNumber(1))
+                            tempPipeIndex = WORKMOD.PipeIndexFromTag(JctObj(ParentJctIndex).PipeNumber(1))
                         End If
                         If JctObj(ParentIndex).NumberOfPipes = 2 Then
-                            tempPipeIndex2 = WORKMOD.PipeIndexFromTag(JctObj(ParentIndex).get_PipeNumber(2))
+                            tempPipeIndex2 = WORKMOD.PipeIndexFromTag(JctObj(ParentIndex).PipeNumber(2))
                         End If
                         If ValveType <> 2 And JctObj(ParentIndex).NumberOfPipes = 2 Then ' not check valve
                             ' The sign of the flow in the first pipe picks which pipe is treated
@@ -475,14 +485,14 @@ Partial Friend Class CJctReliefValve
                             End If
                             With PipeObj(PipeNum1)
                                 If .OutputFlowPipe >= 0.0# Then
-                                    Diam1RedFt = .get_IDFeet(diaChangeEnum.diaSolverReduced)
+                                    Diam1RedFt = .IDFeet(diaChangeEnum.diaSolverReduced)
                                     If PipeNum2 > 0 Then
-                                        Diam1Ft = PipeObj(PipeNum2).get_IDFeet(diaChangeEnum.diaSolverReduced)
+                                        Diam1Ft = PipeObj(PipeNum2).IDFeet(diaChangeEnum.diaSolverReduced)
                                     End If
                                 Else
-                                    Diam1Ft = .get_IDFeet(diaChangeEnum.diaSolverReduced)
+                                    Diam1Ft = .IDFeet(diaChangeEnum.diaSolverReduced)
                                     If PipeNum2 > 0 Then
-                                        Diam1RedFt = PipeObj(PipeNum2).get_IDFeet(diaChangeEnum.diaSolverReduced)
+                                        Diam1RedFt = PipeObj(PipeNum2).IDFeet(diaChangeEnum.diaSolverReduced)
                                     End If
                                 End If
                             End With
@@ -494,9 +504,9 @@ Partial Friend Class CJctReliefValve
                             End If
                             With PipeObj(tempPipeIndex)
                                 If .OutputFlowPipe >= 0.0# Then
-                                    Diam1RedFt = .get_IDFeet(diaChangeEnum.diaSolverReduced)
+                                    Diam1RedFt = .IDFeet(diaChangeEnum.diaSolverReduced)
                                 Else
-                                    Diam1Ft = .get_IDFeet(diaChangeEnum.diaSolverReduced)
+                                    Diam1Ft = .IDFeet(diaChangeEnum.diaSolverReduced)
                                 End If
                             End With
                         End If

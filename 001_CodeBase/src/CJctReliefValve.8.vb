@@ -4,6 +4,19 @@ Option Explicit On
 Imports System.Math
 
 Partial Friend Class CJctReliefValve
+
+    ' Pressure types (none is not yet set), the loss type of a loss coefficient (K, as for
+    ' valves, where Cv is 0 and Kv 7), the default valve type, the opening and closing types,
+    ' the preset profile of a time table, and the time unit family.
+    Private Const ptNONE As Integer = -1
+    Private Const ptPRESSURE As Integer = 1
+    Private Const lptZETA As Integer = 1
+    Private Const ORIFICE As Integer = 0
+    Private Const ocNONE As Integer = 0
+    Private Const ocACTUATOR As Integer = 1
+    Private Const ocZETA_PRESSURE As Integer = 2
+    Private Const pptTME_TABLE As Integer = 0
+    Private Const sptTIME As Integer = TIME_UNITS
 	
 
        'The density that we will use for this type of junction

@@ -161,7 +161,7 @@ Partial Class CJctReliefValve
                         ' Types 5 and 8 use raw data only when VariableDataType is nonzero. With
                         ' 0, the reference is dropped.
                         If .VariableDataType = 0 Then
-                            R = COMPDATA.RawDataManager.RemoveRawDataReference(RawDataKey, JctNumber, COMPDATA.ScenarioMgr.CurrentNumber)
+                            COMPDATA.RawDataManager.RemoveRawDataReference(RawDataKey, JctNumber, COMPDATA.ScenarioMgr.CurrentNumber)
                             RawDataKey = "None"
                         Else
                             P = COMPDATA.RawDataManager.AddRawDataReference(RawDataKey, JctNumber, COMPDATA.ScenarioMgr.CurrentNumber, 1)
@@ -171,7 +171,7 @@ Partial Class CJctReliefValve
                     ' Every other loss type uses no raw data, so any reference under this key is
                     ' removed.
                     Case Else
-                        R = COMPDATA.RawDataManager.RemoveRawDataReference(RawDataKey, JctNumber, COMPDATA.ScenarioMgr.CurrentNumber)
+                        COMPDATA.RawDataManager.RemoveRawDataReference(RawDataKey, JctNumber, COMPDATA.ScenarioMgr.CurrentNumber)
                         RawDataKey = "None"
                         Exit Sub
                 End Select
@@ -627,7 +627,7 @@ Partial Class CJctReliefValve
             Me.mvarOptimizeFlag = .OptimizeFlag
             OC = .NumConstraints
             For ConstraintBeingTested = 1 To OC
-                ConstraintName = .Constraint(ConstraintBeingTested)
+                ConstraintName = .ConstraintName(ConstraintBeingTested)
                 Me.AddConstraint(ConstraintName)
             Next ConstraintBeingTested
         End With

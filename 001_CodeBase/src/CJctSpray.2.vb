@@ -5,6 +5,68 @@ Imports VB = Microsoft.VisualBasic
 
 Partial Friend Class CJctSpray
 
+    ' Spray data a goal seek variable can set (GSCParameter; 0 is none).
+    Private Enum GSCParamEnum
+        GSC_AreaDiameterParameter = 1
+        GSC_SprayHolesParameter = 2
+        GSC_HeaderLossParameter = 3
+    End Enum
+
+    Private mvarTransientSpecialCondition As Integer
+    Private mvarLossType As Integer
+    Private mvarRestrictedArea As Single
+    Private mvarRestrictedAreaUnits As String
+    Public RestrictedAreaSqFt As Single 'restricted CdA in ft2, -1 when its units are unknown
+
+    ' Values kept while a goal seek variable replaces the input (TransferXTSAndGSCValuesToSolver).
+    Private mvarStoredFlowArea As Single
+    Private mvarStoredSpargerHoles As Integer
+    Private mvarStoredRestrictedArea As Single
+
+    ' Solver values
+    Public SteadyCdA As Single 'steady CdA in ft2
+    Public LastCdA As Single 'CdA of the previous transient step
+    Public CdASolver As Single
+    Public SpargerHolesSolver As Integer
+    Public ExitPressureSolver As Single
+    Public ExitFlowrate As Single
+    Public RSpray As Single 'resistance: pressure = RSpray * flow^2 + exit pressure
+    Public TransientExists As Boolean
+
+    ' Parameters a transient event can watch.
+    Private Enum TransientEventParamEnum
+        Event_Time = 0
+        Event_JunctionPressure = 1
+        Event_JunctionFillVolume = 2
+        Event_JunctionSurfaceLevel = 3
+        Event_JunctionInputFlow = 4
+        Event_PipeOutFlowrate = 5
+        Event_PipeInFlowrate = 6
+        Event_PipeVelocity = 7
+        Event_AbsoluteFlowDirectionReversal = 8
+        Event_RelativeFlowDirectionReversal = 9
+        Event_JunctionInputCoefficientOutput = 10
+        Event_AbsolutePipeVelocity = 11
+        Event_AbsolutePipeFlowrate = 12
+        Event_PumpStateChange = 13
+        Event_JunctionSpecialCondition = 14
+        Event_PumpSpeed = 15
+        Event_PumpHead = 16
+        Event_PumpNPSHA = 17
+        Event_Max_PumpSpeed = 18
+        Event_Min_PumpSpeed = 19
+        Event_JunctionSpecificVolume = 20
+        Event_JunctionFlowrate = 21
+        Event_JunctionDriveFlowrate = 22
+        Event_JunctionBubbleFraction = 23
+        Event_PipeStateChange = 24
+        Event_JunctionExitPressure = 25
+        Event_PumpCurveHeadMargin = 26
+        Event_PumpCurveFlowMargin = 27
+        Event_ValveState = 28
+        Event_ValveDemand = 29
+    End Enum
+
     ''' <summary>
     ''' Writes one global-sensitivity parameter into the solver fields. Only the All and GSC value
     ''' types act, and an unmatched GSCParameter changes nothing.
@@ -804,10 +866,80 @@ ExitRoutine:
         End Set
     End Property
 
-    Public ReadOnly Property EventFirstObject(ByVal Index As Integer) As Integer
+    Public Property EventFirstObject(ByVal Index As Integer) As Integer
         Get
             EventFirstObject = mvarEventFirstObject(Index)
         End Get
+        Set(ByVal Value As Integer)
+            mvarEventFirstObject(Index) = Value
+        End Set
     End Property
+    Public Property EventParameter(ByVal Index As Integer) As Integer
+        Get
+            EventParameter = mvarEventParameter(Index)
+        End Get
+        Set(ByVal Value As Integer)
+            mvarEventParameter(Index) = Value
+        End Set
+    End Property
+    Public Property EventOperator(ByVal Index As Integer) As Integer
+        Get
+            EventOperator = mvarEventOperator(Index)
+        End Get
+        Set(ByVal Value As Integer)
+            mvarEventOperator(Index) = Value
+        End Set
+    End Property
+    Public Property EventValue(ByVal Index As Integer) As Single
+        Get
+            EventValue = mvarEventValue(Index)
+        End Get
+        Set(ByVal Value As Single)
+            mvarEventValue(Index) = Value
+        End Set
+    End Property
+    Public Property EventValueUnits(ByVal Index As Integer) As String
+        Get
+            EventValueUnits = mvarEventValueUnits(Index)
+        End Get
+        Set(ByVal Value As String)
+            mvarEventValueUnits(Index) = Value
+        End Set
+    End Property
+    Public Property EventSecondLocation(ByVal Index As Integer) As Integer
+        Get
+            EventSecondLocation = mvarEventSecondLocation(Index)
+        End Get
+        Set(ByVal Value As Integer)
+            mvarEventSecondLocation(Index) = Value
+        End Set
+    End Property
+    Public Property EventSecondObject(ByVal Index As Integer) As Integer
+        Get
+            EventSecondObject = mvarEventSecondObject(Index)
+        End Get
+        Set(ByVal Value As Integer)
+            mvarEventSecondObject(Index) = Value
+        End Set
+    End Property
+    ' Stored as an Integer, True as -1.
+    Public Property RepeatTransient(ByVal Index As Integer) As Boolean
+        Get
+            RepeatTransient = CBool(mvarRepeatTransient(Index))
+        End Get
+        Set(ByVal Value As Boolean)
+            mvarRepeatTransient(Index) = CInt(Value)
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' A spray has no size-dependent multipliers, so the restricted CdA goes to the parent junction
+    ''' as it is. Nothing happens without a parent.
+    ''' </summary>
+    Public Sub UpdateLossFactor(Optional ByRef diaChangeType As diaChangeEnum = diaChangeEnum.diaInput)
+        Dim ParentIndex As Integer = Math.Abs(ParentJctIndex)
+        If ParentIndex = 0 Then Exit Sub
+        JctObj(ParentIndex).CdASolverSet(RestrictedAreaSqFt * CdAMultiplier)
+    End Sub
 
 End Class

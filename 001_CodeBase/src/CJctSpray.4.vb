@@ -4,6 +4,34 @@ Option Explicit On
 Imports VB = Microsoft.VisualBasic
 Partial Friend Class CJctSpray
 
+    ' Loss kinds.
+    Private Enum JunctionLossTypes
+        JunctionLossTypeExternal = 0
+    End Enum
+
+    ' Loss kinds.
+    Private Enum JctLossTypeEnum
+        External = 0
+    End Enum
+
+    ' Curve fit kinds.
+    Private Enum CurveFitEnum
+        UseKCurve = 0
+    End Enum
+
+    ' How much CopyJctTypeFrom copies.
+    Private Enum CopyLevelEnum
+        CopyAll = 0
+        OptionsPageOnly = 1
+    End Enum
+
+    ' Sizing and cost levels of OptimizeFlag (GlobalMod.optlevelEnum).
+    Private Enum OptimizeEnum
+        SizeItem = optlevelEnum.optlevelDiscrete
+        OptimizeIncludedInSizing = optlevelEnum.optlevelCostInObjective
+        OptimizeOnly = optlevelEnum.optlevelCostReportOnly
+    End Enum
+
     '----------------------------------------------------------------------------
     ' Spray module variables
     '----------------------------------------------------------------------------
@@ -297,7 +325,7 @@ Partial Friend Class CJctSpray
         Dim OtherSpray As CJctSpray
 
         ' A source of any other junction type copies nothing, and only the loss factor is updated.
-        If OtherJct.JctType = JunctionTypeEnum.JunctionTypeSpray Then
+        If OtherJct.JctType = JunctionTypeEnum.SPRAY Then
 
             OtherSpray = OtherJct.JSpray
 

@@ -3,6 +3,11 @@ Option Explicit On
 
 Partial Friend Class CJctTank
 
+    ' Difference methods of the tank equations.
+    Private Enum DiffMethodEnum
+        diffmethodExplicitBE = 0
+    End Enum
+
     'NOTE:  Internal units for all single and double values MUST be in feet,
     '       lbm/s, PSIA and deg. F.  Thus all default units should be returned
     '       in this format.  Also all Import/Export data MUST be in these units

@@ -488,8 +488,8 @@ Partial Friend Class CJctTank
             ' Old data is forced to tank type 0, and its liquid surface is placed at the parent
             ' junction's own elevation and units.
             TankType = 0
-            LiquidElevationUnits = JctObj.Item(ParentJctIndex).ElevationUnits
-            LiquidElevation = JctObj.Item(ParentJctIndex).Elevation
+            LiquidElevationUnits = JctObj(ParentJctIndex).ElevationUnits
+            LiquidElevation = JctObj(ParentJctIndex).Elevation
         End If
 
         SetInitialElevationData()

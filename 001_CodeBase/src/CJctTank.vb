@@ -4,6 +4,11 @@ Imports System.Math
 Imports C1.C1Report
 
 Partial Friend Class CJctTank
+
+    ' Unit family of the transient data's time axis.
+    Private Enum ElemParams
+        Time = TIME_UNITS
+    End Enum
 	
     ''' <summary>
     ''' Tank junction data: user inputs with their unit strings, solver-side copies, saved values
@@ -353,7 +358,7 @@ Partial Friend Class CJctTank
                 Case 0 'Time data
                     ' The result is in the preferred time units despite the variable name, because
                     ' the note below prints it with those units.
-                    TransientStartTimeSeconds = COMPDATA.TransientControl.StartTimeSeconds() * UNITS.GetConversionFactor(ElemParams.Time, "seconds", COMPDATA.ParameterData.PreferredUnits(ElemParams.Time))
+                    TransientStartTimeSeconds = COMPDATA.TransientControl.StartTimeSeconds * UNITS.GetConversionFactor(ElemParams.Time, "seconds", COMPDATA.ParameterData.PreferredUnits(ElemParams.Time))
                     vInitialTransient = TransientData(0).GetInterpolatedValue(TransientStartTimeSeconds, 1, True, False, 0)
                     ' The start check uses a looser tolerance than the repeat checks below.
                     If NearRealNumbers(vInitialTransientSteady, vInitialTransient, 0.999) = False Then
@@ -389,7 +394,7 @@ Partial Friend Class CJctTank
                 End If
                 ErrorMessage = "Inconsistent input." & vbCrLf & vbCrLf & ErrorMessage
                 If AbsoluteTime = 0 Then
-                    TransientStartTimeSeconds = COMPDATA.TransientControl.StartTimeSeconds() * UNITS.GetConversionFactor(ElemParams.Time, "seconds", COMPDATA.ParameterData.PreferredUnits(ElemParams.Time))
+                    TransientStartTimeSeconds = COMPDATA.TransientControl.StartTimeSeconds * UNITS.GetConversionFactor(ElemParams.Time, "seconds", COMPDATA.ParameterData.PreferredUnits(ElemParams.Time))
                     ' The note is added only when the simulation start is nonzero and differs from
                     ' the first X value of the first section.
                     If TransientStartTimeSeconds <> TransientData(0).XValue(0) And TransientStartTimeSeconds <> 0 Then

@@ -9,6 +9,27 @@ Imports C1.Win.C1FlexGrid.Classic
 ''' EXE_Mode is set, most routines skip runtime errors instead of raising them.
 ''' </summary>
 Friend Class CJctTeeWye
+
+	' Flow-splitting parameters a solver step stores (ParamToSet of the flow split store).
+	Private NotInheritable Class ELEMDATA
+		Public Enum FlowsSplittingItems
+			flowsplittingFLOW = 0
+			flowsplittingK = 1
+			flowsplittingPATTERN = 2
+			flowsplittingDP = 3
+		End Enum
+	End Class
+
+    ' Junction type numbers.
+    Private Enum CompTypeEnum
+        compTee = JunctionTypeEnum.TEE_AND_WYE
+    End Enum
+
+    ' Modes of the data compare.
+    Private Enum modecompareENUM
+        modecompareBUILDCDBNoClobber = 0
+        modecompareREAD = 1
+    End Enum
 	
 	''' <summary>
 	''' Values 0..3 map to sharp straight, rounded straight, sharp area-change and symmetrical wye

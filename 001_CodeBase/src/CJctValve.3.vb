@@ -2,6 +2,18 @@ Option Strict Off
 Option Explicit On
 
 Partial Friend Class CJctValve
+
+    ' Exit valves (ExitType): 1 discharges to a given pressure.
+    Private Enum jctValveExitTypeEnum
+        jctValveExitTypePressure = 1
+    End Enum
+
+    ' Valve data a goal seek variable sets, as GlobalMod.GSCVarValveEnum.
+    Private Enum gscParameterEnum
+        gscParameterCv = GSCVarValveEnum.GSCVarValveLoss
+        gscParameterRstrctd_Area = GSCVarValveEnum.GSCVarValveCdA
+        gscParameterPctOpen = GSCVarValveEnum.GSCVarValveOpenPct
+    End Enum
     '========================================================================
     'Property to access loss multiplier CRawDataSet data
     'in Dia Factor direction, but use solver diameters

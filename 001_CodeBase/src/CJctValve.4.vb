@@ -2,6 +2,55 @@ Imports C1.Win.C1FlexGrid.Classic
 
 Partial Friend Class CJctValve
 
+    ' The 3-K loss type whose coefficients the user gives.
+    Private Enum Darby3KLossTypeEnum
+        Darby3KLoss = 11
+    End Enum
+
+    ' Sizing and cost levels of OptimizeFlag (GlobalMod.optlevelEnum).
+    Private Enum OptConstraintEnum
+        OptConstraintSized = optlevelEnum.optlevelDiscrete
+        OptConstraintCost = optlevelEnum.optlevelCostInObjective
+        OptConstraintCostReportOnly = optlevelEnum.optlevelCostReportOnly
+    End Enum
+
+    ' Master-default parameter numbers of the valve data.
+    Private Enum ValveMDParamNums
+        ValveMDExitType = 101
+        ValveMDBackPressure = 102
+        ValveMDBackTemperature = 103
+        ValveMDRestrictedArea = 104
+        ValveMDLossCoefficient = 105
+        ValveMDValvePresentationStyle = 106
+        ValveMDEquivLengthLossType = 107
+        ValveMDLossFlowValue = 108
+        ValveMDLossCoeffFlowValueRed = 109
+        ValveMDLossCoeffFlowValueFlanged = 110
+        ValveMDCvKv = 111
+        ValveMDTubeThickness = 112
+        ValveMDValveOD = 113
+        ValveMDValveL = 114
+        ValveMDValveID = 115
+        ValveMDPercentOpen = 116
+        ValveMDPercentOpenVariable = 117
+        ValveMDFlowInfo = 118
+        ValveMDFlowInfo2 = 119
+        ValveMDRefDensity = 120
+        ValveMDRedLossAdjustment = 121
+        ValveMDArea = 122
+        ValveMDSource = 123
+        ValveMDTransientExitPressureYON = 124
+        ValveMDTransientTemperatureYON = 125
+        ValveMDTransientPressurePercentYON = 126
+        ValveMDTransientSpecialConditions = 127
+        ValveMDTransientRepeatedYON = 128
+        ValveMDTransientStartTimePD = 129
+        ValveMDTransientExitPressureEvent = 130
+        ValveMDTransientTemperatureEvent = 131
+        ValveMDOptimizeFlag = 132
+        ValveMDConstraintNames = 133
+    End Enum
+
     ''' <summary>
     ''' LocalDiamFt is in feet. It is scaled into the table's X units, and the value is read from
     ''' table column 1.

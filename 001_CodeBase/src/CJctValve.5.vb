@@ -3,6 +3,44 @@ Imports C1.Win.C1FlexGrid
 
 Partial Friend Class CJctValve
 
+    ' Master-default parameter numbers of the valve data.
+    Private Enum eMDVI
+        CalcType = 101
+        ExitPressure = 102
+        ExitTemperature = 103
+        CdAVal = 104
+        LossFactorMethod = 105
+        LossFactorSource = 106
+        KLossType = 107
+        EquivLengthType = 108
+        LossFactor = 109
+        LossFactor2 = 110
+        LossFactorUnits = 111
+        Xt = 112
+        ReferenceDensity = 113
+        PercentOpen = 114
+        PercentOpenDataExists = 115
+        FD = 116
+        FL = 117
+        ValveFL_Diam = 118
+        IndependentVariable = 119
+        ConstantA = 120
+        ReducedPorts = 121
+        BaseArea = 122
+        CdASource = 123
+        FirstTransient = 124
+        SecondTransient = 125
+        FirstEvent = 126
+        SecondEvent = 127
+        AbsoluteTransientData = 128
+        TransientSpecialCondition = 129
+        RepeatTransient = 130
+        TransientStart = 131
+        SizingLevel = 132
+        ConstraintType = 133
+        VlvType = 134
+    End Enum
+
     'Data Record Variables
 
     ''' <summary>

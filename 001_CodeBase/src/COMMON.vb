@@ -82,29 +82,10 @@ Module COMMON
     Public Const CSIDL_FLAG_CREATE As Integer = &H8000
 
     Public Declare Function _
-        GetProfileString Lib "kernel32" _
-        Alias "GetProfileStringA" (ByVal lpAppName As  _
-        String, ByVal lpKeyName As String, _
-        ByVal lpDefault As String, _
-        ByVal lpReturnedString As String, ByVal nSize As  _
-        Integer) As Integer
-
-    Public Declare Function _
         WriteProfileString Lib "kernel32" _
         Alias "WriteProfileStringA" (ByVal lpszSection  _
         As String, ByVal lpszKeyName As String, _
         ByVal lpszString As String) As Integer
-    Public Declare Function WritePrivateProfileString Lib "kernel32" Alias "WritePrivateProfileStringA" ( _
-    ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal lpString As String, ByVal lpFileName As String) As Integer
-    Public Declare Function GetPrivateProfileString Lib "kernel32" Alias "GetPrivateProfileStringA" ( _
-        ByVal lpAppName As String, _
-        ByVal lpKeyName As String, _
-        ByVal lpDefault As String, _
-        ByVal lpReturnedString As System.Text.StringBuilder, _
-        ByVal nSize As Integer, _
-        ByVal lpFileName As String _
-        ) _
-    As Integer
 
     '--------------------------------------------------------------------------------
     '    Name       :    AltMaskSelected / CtrlMaskSelected / ShiftMaskSelected

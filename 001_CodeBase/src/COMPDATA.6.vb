@@ -24,7 +24,7 @@ Partial Module COMPDATA
                 If JctObj(TempDimIndex).GoJunction.Document Is Nothing Then GoTo NextDimIndex
                 ' The label is reached through the junction's document, so it is removed
                 ' before the junction itself.
-                JctObj(TempDimIndex).GoJunction.Document.Remove(JctObj(TempDimIndex).GoJunction.AFTLabel)
+                JctObj(TempDimIndex).GoJunction.Document.Remove(JctObj(TempDimIndex).GoJunction.RENVEVIALabel)
                 JctObj(TempDimIndex).GoJunction.Document.Remove(JctObj(TempDimIndex).GoJunction)
 NextDimIndex:
                 JctObj(TempDimIndex).GoJunction.Image.Image.Dispose()

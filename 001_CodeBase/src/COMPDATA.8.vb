@@ -679,6 +679,18 @@ Partial Module COMPDATA
         End Sub
     End Structure
 
+    ' The add-loss categories of AddLossType.LossName, numbered 1 to 7 in the order they are
+    ' written out.
+    Enum POINTSTYPE
+        BEND = 1
+        VALVE
+        CHECKVALVE
+        ORIFICE
+        AREACHANGE
+        ENTRANCE
+        OTHER
+    End Enum
+
     Structure ModelDataPref
         Dim MDDisplayType As MDDisplayTypeEnum
         Dim NumScenarioColors As Integer

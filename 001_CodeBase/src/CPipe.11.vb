@@ -1,4 +1,13 @@
 Partial Friend Class CPipe
+
+    ' Pipe geometries (Geometry), as GlobalMod.PipeGeomEnum; an eccentric cylinder is not one of them.
+    Private Enum PipeGeometry
+        gemRectDuct = PipeGeomEnum.pipeGeomRectangular
+        gemCylinder = PipeGeomEnum.pipeGeomCylindrical
+        gemEccCylinder = PipeGeomEnum.pipeGeomLast + 1
+        gemNonCylinder = PipeGeomEnum.pipeGeomNonCylinder
+        gemAnnulus = PipeGeomEnum.pipeGeomAnnulus
+    End Enum
     ''' <summary>
     ''' The list is 1-based, so a return of 0 always means not found.
     ''' </summary>

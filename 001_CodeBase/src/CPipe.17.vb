@@ -25,7 +25,7 @@ Partial Friend Class CPipe
         ' VertexNum 2, slots 2 and 3 take the values from slots 3 and 4.
         For i = VertexNum To DirectCast(mGoPipe.RealLink, GoStroke).PointsCount - 1
 
-            Me.Item(i) = Me.Item(i + 1)
+            Me.mvarX(i) = Me.mvarX(i + 1)
 
             Me.mvarY(i) = Me.mvarY(i + 1)
             Me.mvarZ(i) = Me.mvarZ(i + 1)
@@ -77,7 +77,7 @@ Partial Friend Class CPipe
         ' to this pipe is set straight away.
         mGoPipe = New AFTDiagramPipe("")
 
-        mGoPipe.RENVEVIAPipe = Me
+        mGoPipe.AFTPipe = Me
 
         For i = 0 To Points.Length - 1
             DirectCast(mGoPipe.RealLink, GoStroke).AddPoint(Points(i))

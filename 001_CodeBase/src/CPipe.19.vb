@@ -1,5 +1,31 @@
 Partial Friend Class CPipe
 
+    ' Friction models.
+    Private Enum FrictionModelEnum
+        AbsRough = 0
+        DualCurveFrictionFactor = 1
+    End Enum
+
+    ' Unit families used here.
+    Private Enum UnitsOfMeasureEnum
+        RoughnessSmall = DIAMETER_UNITS
+        Force = FORCE_UNITS
+    End Enum
+
+    ' Cost objectives of a sizing run.
+    Private Enum CostOptimizeEnum
+        NoOptimize = 0
+        OptimizeNPV = 1
+        OptimizeInvestment = 2
+        OptimizeFirstYear = 3
+    End Enum
+
+    ' Pipe geometries (Geometry), as GlobalMod.PipeGeomEnum.
+    Private Enum GeometryEnum
+        Duct = PipeGeomEnum.pipeGeomRectangular
+        Cylindrical = PipeGeomEnum.pipeGeomCylindrical
+    End Enum
+
     Public Property IsothermalTemperatureDegR() As Double
         Get
             ' Under solution method 7, the pipe's own temperature is used only when it is positive
@@ -253,8 +279,8 @@ Partial Friend Class CPipe
                 ' The database ID is carried through feet into the units the pipe already shows,
                 ' so a 6 inch ID on a pipe shown in feet stores 0.5.
                 Dim UnitsString As String = mvarIDUnits
-                Me.Geometry = COMPDATA.PipeMaterialList.Item(MaterialIndex).Geometry
-                PipeTypeData = COMPDATA.PipeMaterialList.Item(MaterialIndex).PipeSize(SizeIndex).PipeType(TypeIndex)
+                Me.Geometry = COMPDATA.PipeMaterialList(MaterialIndex).Geometry
+                PipeTypeData = COMPDATA.PipeMaterialList(MaterialIndex).PipeSize(SizeIndex).PipeType(TypeIndex)
                 mvarID = PipeTypeData.ID * Convert_To_Feet(PipeTypeData.IDUnits) * Convert_From_Feet(UnitsString)
                 mvarIDUnits = UnitsString
                 If Geometry = GeometryEnum.Duct Then

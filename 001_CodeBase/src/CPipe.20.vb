@@ -2,6 +2,15 @@ Imports System.Math
 
 Partial Friend Class CPipe
 
+    ' Roughness types (RoughnessType, as PIPEMod.GetRoughText): absolute, relative, the
+    ' Hazen-Williams factor, an explicit friction factor, and a hydraulic resistance, which this
+    ' program's list does not have.
+    Private Const rghSpecEpsilon As Integer = 0
+    Private Const rghSpecEpsD As Integer = 1
+    Private Const rghSpecCHW As Integer = 3
+    Private Const rghSpecHW As Integer = 4
+    Private Const rghSpecSI As Integer = 10
+
     ''' <summary>
     ''' Members without an explicit value take the previous value plus one, and the explicit values
     ''' leave gaps. Inserting a member inside a run renumbers every member after it up to the next
@@ -486,7 +495,7 @@ Partial Friend Class CPipe
                     ' SolverThickness keeps its old value. And does not short-circuit, so both
                     ' sides are evaluated.
                     If IsHeatTransferModeled() And (HeatTransferModel = 2 Or HeatTransferModel = 5) Then                'Insulation on the pipe
-                        If HTResistance(3)(diaChangeEnum.diaSolver) > 0.0# Then
+                        If HTResistance(3).ThicknessFeet(diaChangeEnum.diaSolver) > 0.0# Then
                             HTResistance(3).SolverThickness = ValueToSet
                         End If
                     End If

@@ -8,6 +8,57 @@ Imports CodeBase.GlobalMod
 Imports CodeBase.CASQLTABMOD
 Partial Friend Class CPipe
 
+    ' Pipe special conditions (SpecialCondition).
+    Private Enum gpSpecialConditionEnum
+        gpSpecialConditionNone = 0
+        gpSpecialConditionClosed = 1
+    End Enum
+
+    ' Links of pipe data to another pipe.
+    Private Enum DataLinkEnums
+        LINKPIPENONE = 0
+        LINKPIPEBASIS = 1
+    End Enum
+
+    ' Sizing and cost levels of OptimizeFlag (GlobalMod.optlevelEnum).
+    Private Enum OptimizeFlagEnum
+        OPTDIAMETER = optlevelEnum.optlevelDiscrete
+        OPTDEP = optlevelEnum.optlevelDependentDesignCase
+        optCostReport = optlevelEnum.optlevelCostReportOnly
+        optCostBasis = optlevelEnum.optlevelCostInObjective
+        ' Levels read from older files: no sizing, cost only (when sizing is not in use) and a
+        ' sizing limit that is reset to no sizing.
+        optiFLAG_NORMAL_NO_AUTOSIZE = optlevelEnum.optlevelNone
+        optiFLAG_DIAM_ONLY = optlevelEnum.optlevelCostReportOnly
+        optiFLAG_RESTORE_SIZING_LIMIT = optlevelEnum.optlevelDiscrete + 1
+    End Enum
+
+    ' Heat transfer models of a pipe.
+    Private Enum HeatModelTypeEnum
+        heatModelTypeIsothermal = 0
+        heatModelTypeAdiabatic = 1
+        heatModelTypeConstantHeatFlux = 2
+        heatModelTypeConstantHeatRate = 3
+        heatModelTypeConvective = 4
+        heatModelTypeConvectiveHeatFlux = 5
+    End Enum
+
+    ' Whether a resistance has been calculated.
+    Private Enum htAppliedEnum
+        htAppliedNotCalculated = 0
+    End Enum
+
+    ' Where an insulation layer's properties come from.
+    Private Enum htPropertiesSourceEnum
+        htPropsUser = 0
+        htPropsInsulationDatabase = 1
+    End Enum
+
+    ' Index in HTResistance of the outer insulation layer.
+    Private Enum HTResistanceNumEnum
+        HTRes_ExternalInsulation = 3
+    End Enum
+
 
     ''' <summary>
     ''' Rebuilds the pipe's property grid from this object's fields, adding section headers and rows

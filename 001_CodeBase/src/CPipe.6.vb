@@ -8,6 +8,16 @@ Imports System.Collections.Generic
 
 Partial Friend Class CPipe
 
+    ' Heat transfer resistances of a pipe wall (HTResistance index), from the fluid outwards.
+    Private Enum wallNodeEnum
+        wallNodeFluid = 1
+        wallNodePipe = 2
+        wallNodePipeIns1 = 3
+        wallNodePipeIns2 = 4
+        wallNodePipeIns3 = 5
+        wallNodeExternal = 6
+    End Enum
+
 
 #Region "PipeList Business"
 

@@ -597,7 +597,7 @@ Partial Friend Class CPipe
                     For i = 2 To 5
                         If HTResistance(HTResistanceOrder(i)).Applied <> 0 Then
                             LShort = R2
-                            R2 = R2 + HTResistance(HTResistanceOrder(i))(diaChangeEnum.diaSolver)
+                            R2 = R2 + HTResistance(HTResistanceOrder(i)).ThicknessFeet(diaChangeEnum.diaSolver)
                         End If
                     Next i
 
@@ -607,7 +607,7 @@ Partial Friend Class CPipe
                     For i = 2 To 5
                         If HTResistance(HTResistanceOrder(i)).Applied <> 0 Then
                             LShort = R2
-                            R2 = R2 + HTResistance(HTResistanceOrder(i))(diaChangeEnum.diaSolver)
+                            R2 = R2 + HTResistance(HTResistanceOrder(i)).ThicknessFeet(diaChangeEnum.diaSolver)
                         End If
                     Next i
 

@@ -7,6 +7,50 @@ Imports System.Math
 Imports MatLibArrow6
 
 Partial Friend Class CPipe
+
+    ' Codes of the pipe data listed for selection.
+    Private Enum SELPROPCODE
+        SP_NAME = 1
+        SP_DEFSTATUS = 2
+        SP_LENGTH = 3
+        SP_DIAMETER = 4
+        SP_ROUGHNESS = 5
+        SP_ADDLOSS_K = 6
+        SP_DESFACTOR = 7
+        SP_DESFACTOR_LOSSES = 8
+        SP_DESFACTOR_HEATTRANSFER = 9
+        SP_SCALINGFACTOR = 10
+        SP_EQUIVALENT_DIAMETER = 11
+        SP_NUMPARALLELCONNDUITS = 12
+        SP_FLOW = 13
+        SP_JUNCLABELS = 14
+        SP_GEOMETRY = 15
+        SP_MATERIALNAME = 16
+        SP_SIZENAME = 17
+        SP_TYPENAME = 18
+        SP_HTMODELBOUNDARYTYPE = 19
+        SP_AMBIENTTEMP = 20
+        SP_HEATFLUXHEATRATE = 21
+        SP_INSUL_DATA = 22
+        SP_SPECIALCONDITION = 23
+        SP_NUMBERDESIGNALERTS = 24
+        SP_LABELS = 25
+        SP_ONWORKSPACE = 26
+        SP_INOUTPUT = 27
+        SP_INREPORT = 28
+        SP_SIZINGLEVEL = 29
+        SP_LINK_INDEX = 30
+        SP_NUMSELECTEDSIZES = 31
+        SP_CONSTRAINTLIST = 32
+        SP_ZERO_COST_IF_INIT = 33
+        SP_COSTDBSUSED = 34
+        SP_MATCOSTMULTS = 35
+        SP_INSTALLCOSTMULTS = 36
+        SP_MAINTCOSTMULTS = 37
+        SP_LOSSCOSTMULTS = 38
+        SP_SERVICESTART = 39
+        SP_SERVICEEND = 40
+    End Enum
 	
 	'Pipe Variables
 	

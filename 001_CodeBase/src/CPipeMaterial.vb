@@ -5,6 +5,15 @@ Imports System.Math
 
 Friend Class CPipeMaterial
 
+    ' Temperature-dependent properties of a material.
+    Private Enum ePropertyTypes
+        TDependentProperty_Density = 0
+        TDependentProperty_Viscosity = 1
+        TDependentProperty_ThermalExp = 2
+        TDependentProperty_HeatCapacity = 3
+        TDependentProperty_Conductivity = 4
+    End Enum
+
     'exchange name (MST database)
     Public MSTSourceDBIndex As Integer
 

@@ -325,8 +325,8 @@ Partial Friend Class CScenario
                 JctObj(ChgIndex).Number = NewJctNumWithType
                 LoadAndSetupJctIcon(ChgIndex, FORMWorkspace.DiagramWS, True, 0)
                 SetupObjectLabel(JctObj(ChgIndex).GoJunction)
-                JctObj(ChgIndex).GoJunction.AFTLabel.Text = JctObj(ChgIndex).LabelText
-                JctObj(ChgIndex).GoJunction.AFTAlignLabel(AFTDiagramAlign.TopCenter)
+                JctObj(ChgIndex).GoJunction.RENVEVIALabel.Text = JctObj(ChgIndex).LabelText
+                JctObj(ChgIndex).GoJunction.RENVEVIAAlignLabel(RENVEVIADiagramAlign.TopCenter)
                 JctObj(ChgIndex).UpdateJctLabel(True)
                 FORMWorkspace.MorphJunction(JctObj(i), JctObj(ChgIndex))
                 ChgIndex = MaxJctIndex

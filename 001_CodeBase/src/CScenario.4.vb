@@ -309,9 +309,9 @@ Partial Class CScenario
                         FORMWorkspace.DiagramWS.Document.Add(.GoPipe)
                         .Selected = False
                         FORMWorkspace.DiagramWS.Document.LinksLayer.MoveBefore(Nothing, .GoPipe)
-                        .GoPipe.RENVEVIASnapToGrid(FORMWorkspace.DiagramWS)
+                        .GoPipe.AFTSnapToGrid(FORMWorkspace.DiagramWS)
                         'save the icon owningobject under the pipe created
-                        .GoPipe.RENVEVIAPipe = PipeObj(MaxPipeIndex)
+                        .GoPipe.AFTPipe = PipeObj(MaxPipeIndex)
                         WORKMOD.SetupObjectLabel(.GoPipe)
                         .GoPipe.SetPipeProperties(FORMWorkspace.DiagramWS)
                     End With
@@ -335,9 +335,9 @@ Partial Class CScenario
                         FORMWorkspace.DiagramWS.Document.Add(.GoPipe)
                         .Selected = False
                         FORMWorkspace.DiagramWS.Document.LinksLayer.MoveBefore(Nothing, .GoPipe)
-                        .GoPipe.RENVEVIASnapToGrid(FORMWorkspace.DiagramWS)
+                        .GoPipe.AFTSnapToGrid(FORMWorkspace.DiagramWS)
                         'save the icon owningobject under the pipe created
-                        .GoPipe.RENVEVIAPipe = PipeObj(MaxPipeIndex)
+                        .GoPipe.AFTPipe = PipeObj(MaxPipeIndex)
                         WORKMOD.SetupObjectLabel(.GoPipe)
                         .GoPipe.SetPipeProperties(FORMWorkspace.DiagramWS)
                     End With

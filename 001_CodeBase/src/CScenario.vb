@@ -463,8 +463,8 @@ Partial Friend Class CScenario
             ' number, not to the array width.
             mvarTransientMessageArchiveNumber(mvarNumArchiveSets) = NumErrorMessages
             For k = 1 To NumErrorMessages   'there are a max of 10 error locations in the transients, however in GIO only one error is allowed to migrate through solver...
-                mvarTransientMessageArchive(mvarNumArchiveSets, k) = CodeBase.SolveMod.EventMessagesByTime(k)
-                mvarTransientMessageArchiveJctTag(mvarNumArchiveSets, k) = CodeBase.SolveMod.EventJctNumberByTime(k)
+                mvarTransientMessageArchive(mvarNumArchiveSets, k) = CodeBase.JUNCTION.EventMessagesByTime(k)
+                mvarTransientMessageArchiveJctTag(mvarNumArchiveSets, k) = CodeBase.JUNCTION.EventJctNumberByTime(k)
             Next k
             ' Builds a comma-separated list of the Number of each junction whose transient data
             ' was extrapolated, e.g. "4,12". It stays empty when there are none. The list holds

@@ -441,7 +441,7 @@ Partial Module ComponentData
     ''' <summary>
     ''' This uses the same fallback order as the AFTComboBox overload.
     ''' </summary>
-    Public Sub SetListIndexToUnits(ByRef ListBox As RENVEVIAUnitComboBox, ByRef InputUnits As String)
+    Public Sub SetListIndexToUnits(ByRef ListBox As AFTUnitComboBox, ByRef InputUnits As String)
 
         If Change_ComboBox_ListIndex(ListBox, InputUnits, False, False, False) Then Exit Sub
         If Change_ComboBox_ListIndex(ListBox, ParameterData.PreferredUnits(0), False, False, False) Then Exit Sub

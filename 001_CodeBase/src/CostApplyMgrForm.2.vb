@@ -22,7 +22,7 @@ Partial Friend Class CostApplyMgrForm
         Dim objIndex As Integer
         Dim CostType As optobjCostTypeEnum
         Dim PipeOrJctType As Integer
-        Dim FG As AFTGrid = GRD_CostApply
+        Dim FG As RENVEVIAGrid = GRD_CostApply
 
         ' Stays False until the first matching row, so the early exit cannot fire before any
         ' match.

@@ -59,7 +59,7 @@ Partial Friend Class CostApplyMgrForm
         Dim strOther As String
         Dim sngTime As Single
         Dim strTemp As String
-        Dim strGrid As AFTGrid
+        Dim strGrid As RENVEVIAGrid
         strGrid = GRD_CostApply
         ' The integer stored in the cell's data picks the check. Only multiplier and start/stop
         ' cells are validated here.

@@ -27,7 +27,7 @@ Partial Friend Class CostApplyMgrForm
     Public WithEvents BTN_OK As System.Windows.Forms.Button
     Public WithEvents BTN_Help As System.Windows.Forms.Button
     Public WithEvents BTN_Cancel As System.Windows.Forms.Button
-    Public WithEvents GRD_CostApply As CodeBase.AFTGrid
+    Public WithEvents GRD_CostApply As CodeBase.RENVEVIAGrid
     Public WithEvents LBL_ReadOnly As System.Windows.Forms.Label
     Public WithEvents IMG_OptUnSelected As System.Windows.Forms.PictureBox
     Public WithEvents IMG_OptSelected As System.Windows.Forms.PictureBox

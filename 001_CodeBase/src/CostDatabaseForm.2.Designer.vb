@@ -2,7 +2,7 @@ Partial Class CostDatabaseForm
     Inherits System.Windows.Forms.Form
 
     Public WithEvents FRM_ValveDef As System.Windows.Forms.GroupBox
-    Public WithEvents GRD_AddLossCosts As AFTGrid
+    Public WithEvents GRD_AddLossCosts As RENVEVIAGrid
     Public WithEvents LBL_CurrentAddLoss As System.Windows.Forms.Label
     Public WithEvents LBL_AddLossList As System.Windows.Forms.Label
     Public WithEvents _FRM_TabFolder_3 As System.Windows.Forms.Panel

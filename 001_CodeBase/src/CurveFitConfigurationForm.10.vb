@@ -314,8 +314,8 @@ Partial Friend Class CurveFitConfigurationForm
         diag.Document.Add(goImage1)
         diag.Margin = CType(New System.Windows.Forms.Padding(10), System.Windows.Forms.Padding)
 
-        diag.AFTPageConfiguration = (PrintPageConfigs(4).Clone)
-        diag.AFTPageConfiguration.ExportAs = ExportEnum.jpg
+        diag.RENVEVIAPageConfiguration = (PrintPageConfigs(4).Clone)
+        diag.RENVEVIAPageConfiguration.ExportAs = ExportEnum.jpg
         diag.Print()
 
         gra.Style.Border.BorderStyle = gg

@@ -8,8 +8,8 @@ Partial Class DBManage_Material_Form
         Me.BTN_ExpandNode = New System.Windows.Forms.Button
         Me.BTN_CollapseTree = New System.Windows.Forms.Button
         Me.BTN_ExpandTree = New System.Windows.Forms.Button
-        Me.TAB_Specs = New CodeBase.RENVEVIATab
-        Me.TAB_FrictionDataSets = New CodeBase.RENVEVIATabPage
+        Me.TAB_Specs = New CodeBase.AFTTab
+        Me.TAB_FrictionDataSets = New CodeBase.AFTTabPage
         Me._FRM_TabFolder_0 = New System.Windows.Forms.Panel
         Me.BTN_EditFrictionDataSet = New System.Windows.Forms.Button
         Me.BTN_SetAsDefaultFrictionDataSet = New System.Windows.Forms.Button
@@ -17,7 +17,7 @@ Partial Class DBManage_Material_Form
         Me.BTN_DeleteFrictionDataSet = New System.Windows.Forms.Button
         Me.BTN_SetAsDefaultFrictionAll = New System.Windows.Forms.Button
         Me.LVW_FrictionDataSets = New System.Windows.Forms.ListView
-        Me.TAB_InsulationDataSets = New CodeBase.RENVEVIATabPage
+        Me.TAB_InsulationDataSets = New CodeBase.AFTTabPage
         Me._FRM_TabFolder_1 = New System.Windows.Forms.Panel
         Me.BTN_SetAsDefaultInsulationAll = New System.Windows.Forms.Button
         Me.BTN_DeleteInsulationDataSet = New System.Windows.Forms.Button
@@ -25,7 +25,7 @@ Partial Class DBManage_Material_Form
         Me.BTN_SetAsDefaultInsulationDataSet = New System.Windows.Forms.Button
         Me.BTN_EditInsulationDataSet = New System.Windows.Forms.Button
         Me.LVW_InsulationDataSets = New System.Windows.Forms.ListView
-        Me.TAB_PipeThermophysicalProperties = New CodeBase.RENVEVIATabPage
+        Me.TAB_PipeThermophysicalProperties = New CodeBase.AFTTabPage
         Me._FRM_TabFolder_2 = New System.Windows.Forms.Panel
         Me.FRM_Graph = New System.Windows.Forms.GroupBox
         Me.CMB_GraphPropertyTypes = New CodeBase.AFTComboBox

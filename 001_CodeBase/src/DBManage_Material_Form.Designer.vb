@@ -1,7 +1,7 @@
 Partial Class DBManage_Material_Form
     Inherits System.Windows.Forms.Form
 
-    Public WithEvents TAB_Specs As RENVEVIATab
+    Public WithEvents TAB_Specs As AFTTab
     Public WithEvents LST_Summary As AFTListBox
     Public WithEvents BTN_Edit As System.Windows.Forms.Button
     Public WithEvents BTN_Delete As System.Windows.Forms.Button

@@ -22,7 +22,7 @@ Partial Friend Class DBManage_Material_Form
     Public WithEvents BTN_SetAsDefaultFrictionAll As System.Windows.Forms.Button
     Public WithEvents LVW_FrictionDataSets As System.Windows.Forms.ListView
     Public WithEvents _FRM_TabFolder_0 As System.Windows.Forms.Panel
-    Public WithEvents TAB_FrictionDataSets As RENVEVIATabPage
+    Public WithEvents TAB_FrictionDataSets As AFTTabPage
     Public WithEvents BTN_SetAsDefaultInsulationAll As System.Windows.Forms.Button
     Public WithEvents BTN_DeleteInsulationDataSet As System.Windows.Forms.Button
     Public WithEvents BTN_NewInsulationDataSet As System.Windows.Forms.Button
@@ -30,14 +30,14 @@ Partial Friend Class DBManage_Material_Form
     Public WithEvents BTN_EditInsulationDataSet As System.Windows.Forms.Button
     Public WithEvents LVW_InsulationDataSets As System.Windows.Forms.ListView
     Public WithEvents _FRM_TabFolder_1 As System.Windows.Forms.Panel
-    Public WithEvents TAB_InsulationDataSets As RENVEVIATabPage
+    Public WithEvents TAB_InsulationDataSets As AFTTabPage
     Public WithEvents CMB_GraphPropertyTypes As AFTComboBox
     Public WithEvents BTN_Graph As System.Windows.Forms.Button
     Public WithEvents FRM_Graph As System.Windows.Forms.GroupBox
     Public WithEvents BTN_SpecifyPhysicalProperties As System.Windows.Forms.Button
     Public WithEvents GRD_PhysicalProperties As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
     Public WithEvents _FRM_TabFolder_2 As System.Windows.Forms.Panel
-    Public WithEvents TAB_PipeThermophysicalProperties As RENVEVIATabPage
+    Public WithEvents TAB_PipeThermophysicalProperties As AFTTabPage
 
     Private DBChanged As Boolean
     Private SaveMaterial() As PipeMaterial

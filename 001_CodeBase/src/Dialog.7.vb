@@ -304,7 +304,7 @@ Partial Module Dialog
         ' With ErrorTrap off, errors raised while clearing and loading are not suppressed, even in
         ' EXE_Mode.
         If ErrorTrap = False Then On Error GoTo 0
-        FORMWorkspace.DiagramWS.RENVEVIAClear()
+        FORMWorkspace.DiagramWS.AFTClear()
         OpenBuildFile(ErrorNum)
 
         If EXE_Mode Then On Error Resume Next

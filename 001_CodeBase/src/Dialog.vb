@@ -44,8 +44,8 @@ Partial Module Dialog
 
         'Setup new document formatting for current (Output) format
         FORMOutput.SetupPrintFormatting()
-        DefaultPrintDoc.AFTCustomPagePrinting = True
-        DefaultPrintDoc.AFTCustomPrintSectionNewPage = HoldPrintFormat.PrintSectionNewPage
+        DefaultPrintDoc.RENVEVIACustomPagePrinting = True
+        DefaultPrintDoc.RENVEVIACustomPrintSectionNewPage = HoldPrintFormat.PrintSectionNewPage
 
         'If need be . add INPUT DATA 
         If HoldPrintFormat.PrintModelDataExtra = True Then
@@ -64,17 +64,17 @@ Partial Module Dialog
         DefaultPrintDoc.Document.Add(New Northwoods.Go.GoText)
         ' Works on a clone of printer config 3, so the stored entry changes only through the
         ' copy-back after printing.
-        DefaultPrintDoc.AFTPageConfiguration = PrintPageConfigs(PrinterIndex).Clone
+        DefaultPrintDoc.RENVEVIAPageConfiguration = PrintPageConfigs(PrinterIndex).Clone
 
         ''printing to pdf file
 
-        DefaultPrintDoc.AFTPageConfiguration.Filename = FileName
+        DefaultPrintDoc.RENVEVIAPageConfiguration.Filename = FileName
 
-        DefaultPrintDoc.AFTPageConfiguration.ExportAs = ExportEnum.pdf
+        DefaultPrintDoc.RENVEVIAPageConfiguration.ExportAs = ExportEnum.pdf
 
         DefaultPrintDoc.Print()
         'Put new default values back into array
-        PrintPageConfigs(PrinterIndex) = DefaultPrintDoc.AFTPageConfiguration.Clone
+        PrintPageConfigs(PrinterIndex) = DefaultPrintDoc.RENVEVIAPageConfiguration.Clone
     End Sub
 
     Public Sub FontSelectDialogGeneral(ByRef LocalFont As System.Drawing.Font, ByRef CancelOp As Boolean)

@@ -226,7 +226,7 @@ Friend Class ExcelExportForm
         'Create and populate grid with the display order and isHidden status,
         'so that order/show/hide can be changed via UI.
 
-        Dim G As Graphics
+        Dim G As System.Drawing.Graphics
         Dim NewLen As Integer
         Dim C, R As Integer
         Dim Col, Row As Integer 'Within GRD_DisplayOrder

@@ -5,6 +5,31 @@ Imports Microsoft.VisualBasic.Interaction
 
 Module FLUID
 
+    ' How a fluid property is given against temperature, as GlobalMod.curvefittypeEnums.
+    Public Enum curveFitTypeEnum
+        curvefitUser = curvefittypeEnums.curvefittypeConstant
+        curvefitPolynomial = curvefittypeEnums.curvefittypePolynomial
+        curvefitDataset = curvefittypeEnums.curvefittypeXYInterpolation
+        curvefitViscosityFunction = curvefittypeEnums.curvefittypeViscosityFunc
+        curvefitVaporPressureFunction = curvefittypeEnums.curvefittypeVaporPressFunc
+    End Enum
+
+    ' Fluid properties by number (GetFluidPropertyText).
+    Private Const FLUIDOBJ_DENSITY As Integer = 0
+    Private Const FLUIDOBJ_VISCOSITY As Integer = 1
+    Private Const FLUIDOBJ_SPECIFIC_HEAT As Integer = 2
+    Private Const FLUIDOBJ_THERMAL_CONDUCTIVITY As Integer = 3
+    Private Const FLUIDOBJ_VAPOR_PRESSURE As Integer = 4
+    Private Const FLUIDOBJ_BULK_MODULUS As Integer = 5
+    Private Const FLUIDOBJ_HYSTERETIC_DAMPING As Integer = 6
+    Private Const FLUIDOBJ_YIELD_STRESS As Integer = 7
+    Private Const FLUIDOBJ_ENTHALPY As Integer = 8
+    Private Const FLUIDOBJ_TEMP_SHIFT_MODULUS As Integer = 9
+
+    ' Internal convection models, numbered from 0 with Gnielinski the highest.
+    Private Const INTERNAL_CONVECTION_MODEL_DB As Integer = 0
+    Private Const INTERNAL_CONVECTION_MODEL_GNIELINSKI As Integer = 1
+
 #Region "Variable Declarations"
 
     Private CPConstantsFilename As String

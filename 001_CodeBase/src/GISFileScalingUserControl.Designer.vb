@@ -50,7 +50,7 @@ Partial Class GISFileScalingUserControl
         Me.RENVEVIAComboBoxCurrentPart = New CodeBase.AFTComboBox()
         Me.RENVEVIAComboBoxCurrentPoint = New CodeBase.AFTComboBox()
         Me.RENVEVIAComboBoxCurrentShape = New CodeBase.AFTComboBox()
-        Me.RENVEVIAComboBoxSelectedUnits = New CodeBase.RENVEVIAUnitComboBox()
+        Me.RENVEVIAComboBoxSelectedUnits = New CodeBase.AFTUnitComboBox()
         Me.CancelButton = New System.Windows.Forms.Button()
         Me.GroupBox1.SuspendLayout()
         Me.SuspendLayout()
@@ -391,7 +391,7 @@ Partial Class GISFileScalingUserControl
     Friend WithEvents RENVEVIAComboBoxCurrentShape As AFTComboBox
     Friend WithEvents RENVEVIAComboBoxCurrentPoint As AFTComboBox
     Friend WithEvents RENVEVIAComboBoxCurrentPart As AFTComboBox
-    Friend WithEvents RENVEVIAComboBoxSelectedUnits As RENVEVIAUnitComboBox
+    Friend WithEvents RENVEVIAComboBoxSelectedUnits As AFTUnitComboBox
     Friend WithEvents Commit As Button
     Friend WithEvents CancelButton As Button
 End Class

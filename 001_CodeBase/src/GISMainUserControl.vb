@@ -143,8 +143,8 @@ Friend Class GISMainUserControl
     ''' </summary>
     Private Sub CommitScalingButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CommitScalingButton.Click
         'SET SELECTED UNITS FROM EACH SCALING CONTROL
-        _EGISWrapperPipes.SelectedUnits = GisFileScalingUserControlPipes.AFTComboBoxSelectedUnits.SelectedItem.ToString
-        _EGISWrapperJunctions.SelectedUnits = GisFileScalingUserControlJunctions.AFTComboBoxSelectedUnits.SelectedItem.ToString
+        _EGISWrapperPipes.SelectedUnits = GisFileScalingUserControlPipes.RENVEVIAComboBoxSelectedUnits.SelectedItem.ToString
+        _EGISWrapperJunctions.SelectedUnits = GisFileScalingUserControlJunctions.RENVEVIAComboBoxSelectedUnits.SelectedItem.ToString
 
         'SCALE LENGTHS USING GRID POINTS AND SCALE
         _EGISWrapperPipes.ScalePipeLengths(CDbl(GisFileScalingUserControlPipes.TXTBoxUserGridPoints.Text), CDbl(GisFileScalingUserControlPipes.TXTBoxUserScale.Text))

@@ -890,7 +890,7 @@ Module GRAPHICS
     ''' </summary>
     Public Sub LoadVRLabCtrls()
         Dim I, VRIndex As Integer
-        Dim TempLabel As RENVEVIADiagramLabel
+        Dim TempLabel As AFTDiagramLabel
 
         If EXE_Mode Then On Error Resume Next
 
@@ -905,7 +905,7 @@ Module GRAPHICS
             If VRIndex < VisualOutput.MaxVRImages Then
                 PipeObj(I).VRIndex = VRIndex
                 With FORMVisual
-                    TempLabel = New RENVEVIADiagramLabel(PipeObj(I).VRObject)
+                    TempLabel = New AFTDiagramLabel(PipeObj(I).VRObject)
                     TempLabel.ViewName = FORMVisual.DiagramVR.Name
                     TempLabel.Font = VisualOutput.Font
                     .LBL_ObjText.Add(TempLabel)
@@ -919,12 +919,12 @@ Module GRAPHICS
                     If PipeObj(I).VRLabelX > 0 Then
                         TempLabel.Left = PipeObj(I).VRLabelX
                     Else
-                        TempLabel.Left = PipeObj(I).GoPipe.RENVEVIALabel.Left
+                        TempLabel.Left = PipeObj(I).GoPipe.AFTLabel.Left
                     End If
                     If PipeObj(I).VRLabelY > 0 Then
                         TempLabel.Top = PipeObj(I).VRLabelY
                     Else
-                        TempLabel.Top = PipeObj(I).GoPipe.RENVEVIALabel.Top
+                        TempLabel.Top = PipeObj(I).GoPipe.AFTLabel.Top
                     End If
                     .LBL_ObjText.Item(VRIndex).Tag = ToSTR(-I)
                     VRIndex += 1
@@ -943,7 +943,7 @@ Module GRAPHICS
             If VRIndex < VisualOutput.MaxVRImages Then
                 JctObj(I).VRIndex = VRIndex
                 With FORMVisual
-                    TempLabel = New RENVEVIADiagramLabel(JctObj(I).VRObject)
+                    TempLabel = New AFTDiagramLabel(JctObj(I).VRObject)
                     TempLabel.Font = VisualOutput.Font
                     TempLabel.ViewName = FORMVisual.DiagramVR.Name
                     .LBL_ObjText.Add(TempLabel)
@@ -1566,7 +1566,7 @@ Module GRAPHICS
         Dim SI As Integer, Str1 As String, PipeCount As Integer, JctCount As Integer
         Dim SelectionSet As GoObject()
         Dim VRPipe As AFTDiagramPipe, JctVR As RENVEVIADiagramJunction
-        Dim JOpt As Boolean, VRAnnotation As AFTDiagramAnnotation, VRAnnotationLine As RENVEVIADiagramAnnotationLine
+        Dim JOpt As Boolean, VRAnnotation As AFTDiagramAnnotation, VRAnnotationLine As AFTDiagramAnnotationLine
 
 
         If EXE_Mode Then On Error Resume Next
@@ -1648,9 +1648,9 @@ Module GRAPHICS
         FORMVisual.DiagramVR.BackgroundImage = Nothing
         If VisualOutput.ShowBackgroundPicture = -1 Then
             FORMVisual.DiagramVR.BackgroundImage = FORMWorkspace.DiagramWS.BackgroundImage
-            FORMVisual.DiagramVR.RENVEVIABackgroundImage.Image = FORMWorkspace.DiagramWS.RENVEVIABackgroundImage.Image
-            FORMVisual.DiagramVR.RENVEVIABackgroundImage.Width = FORMVisual.DiagramVR.RENVEVIABackgroundImage.Width * WorkspacePref.BackgroundPictureScaling
-            FORMVisual.DiagramVR.RENVEVIABackgroundImage.Height = FORMVisual.DiagramVR.RENVEVIABackgroundImage.Height * WorkspacePref.BackgroundPictureScaling
+            FORMVisual.DiagramVR.AFTBackgroundImage.Image = FORMWorkspace.DiagramWS.AFTBackgroundImage.Image
+            FORMVisual.DiagramVR.AFTBackgroundImage.Width = FORMVisual.DiagramVR.AFTBackgroundImage.Width * WorkspacePref.BackgroundPictureScaling
+            FORMVisual.DiagramVR.AFTBackgroundImage.Height = FORMVisual.DiagramVR.AFTBackgroundImage.Height * WorkspacePref.BackgroundPictureScaling
         End If
 
         FORMVisual.DiagramVR.RENVEVIAGridLineColor = FORMWorkspace.DiagramWS.RENVEVIAGridLineColor
@@ -1698,16 +1698,16 @@ Module GRAPHICS
         For Each Obj_Renamed As Object In FORMWorkspace.DiagramWS.Document
             If TypeOf Obj_Renamed Is AFTDiagramPipe Then
                 VRPipe = CType(CType(Obj_Renamed, AFTDiagramPipe).Copy(), AFTDiagramPipe)
-                Dim HJColor As Color = CType(Obj_Renamed, AFTDiagramPipe).RENVEVIAPipe.WkspLinkPipeColor
+                Dim HJColor As Color = CType(Obj_Renamed, AFTDiagramPipe).AFTPipe.WkspLinkPipeColor
 
                 ' The report copy gets its own CPipe carrying only the index, so changes to it do
                 ' not reach the workspace pipe. The workspace pipe keeps a reference to its copy
                 ' in VRObject.
-                VRPipe.RENVEVIAPipe = New CPipe
-                VRPipe.RENVEVIAPipe.PipeIndex = CType(Obj_Renamed, AFTDiagramPipe).RENVEVIAPipe.PipeIndex
+                VRPipe.AFTPipe = New CPipe
+                VRPipe.AFTPipe.PipeIndex = CType(Obj_Renamed, AFTDiagramPipe).AFTPipe.PipeIndex
                 VRPipe.RealLink.Movable = False
                 VRPipe.RealLink.Selectable = False
-                CType(Obj_Renamed, AFTDiagramPipe).RENVEVIAPipe.VRObject = VRPipe
+                CType(Obj_Renamed, AFTDiagramPipe).AFTPipe.VRObject = VRPipe
                 ' Without colouring (bit 1 off) or with no bands, the pipe keeps its pen colour,
                 ' and a link pipe colour overrides that. With colouring, a result equal to the
                 ' workspace pipe colour means no band matched, and the pen colour is kept.
@@ -1722,7 +1722,7 @@ Module GRAPHICS
                     End If
                 Else
                     Dim ColormapColor As Color
-                    ColormapColor = GetColorMapColor(CType(Obj_Renamed, AFTDiagramPipe).RENVEVIAPipe.PipeIndex, TimeStep)
+                    ColormapColor = GetColorMapColor(CType(Obj_Renamed, AFTDiagramPipe).AFTPipe.PipeIndex, TimeStep)
                     If ColormapColor = WorkspacePref.PipeColor Then
                         If Not VRPipe.PenColor = WorkspacePref.PipeColor Then
                             VRPipe.ColorMapColor = VRPipe.PenColor
@@ -1733,7 +1733,7 @@ Module GRAPHICS
                         VRPipe.ColorMapColor = ColormapColor
                     End If
                 End If
-                Dim TempPipe As CPipe = CType(Obj_Renamed, AFTDiagramPipe).RENVEVIAPipe
+                Dim TempPipe As CPipe = CType(Obj_Renamed, AFTDiagramPipe).AFTPipe
                 If TempPipe.ShowOnWorkspace = 5 Then
                     ' Closed pipes (ModelStatus 1, 3 or 4) shown with ShowOnWorkspace 5 get width
                     ' 2 and the closed pipe dash style when closed symbols are on; all others are
@@ -1778,13 +1778,13 @@ Module GRAPHICS
                 ' The annotation's data object is shared with the workspace; only the shapes are
                 ' copied. The line copy is assigned before both are added, so the annotation
                 ' points at the line in this document.
-                VRAnnotation.RENVEVIAAnnotation = CType(Obj_Renamed, AFTDiagramAnnotation).RENVEVIAAnnotation
-                VRAnnotationLine = CType(VRAnnotation.Line.Copy(), RENVEVIADiagramAnnotationLine)
+                VRAnnotation.AFTAnnotation = CType(Obj_Renamed, AFTDiagramAnnotation).AFTAnnotation
+                VRAnnotationLine = CType(VRAnnotation.Line.Copy(), AFTDiagramAnnotationLine)
                 VRAnnotation.Line = VRAnnotationLine
                 VRAnnotation.Selectable = True
                 VRAnnotation.Line.Selectable = True
 
-                CType(Obj_Renamed, AFTDiagramAnnotation).RENVEVIAAnnotation.VRObject = VRAnnotation
+                CType(Obj_Renamed, AFTDiagramAnnotation).AFTAnnotation.VRObject = VRAnnotation
                 FORMVisual.DiagramVR.Document.Add(VRAnnotation)
                 FORMVisual.DiagramVR.Document.Add(VRAnnotationLine)
             End If
@@ -2777,7 +2777,7 @@ Module GRAPHICS
     Public Sub LocateTitleText()
         Dim VRScale As Single
         Dim Str1 As String
-        Dim lbllabel As GoRENVEVIAText
+        Dim lbllabel As GoAFTText
         Dim TimeStr As String
         lbllabel = FORMVisual.LBL_Title
         Str1 = ""

@@ -2079,6 +2079,7 @@ Module GlobalMod
         logfileAPS
         logfileANS
         logfilePFA
+        logfileCST
     End Enum
     
     Public Enum lossModelEnum

@@ -387,13 +387,13 @@ Partial Class GraphDataForm
         '
         'tl_XTS
         '
-        Me.tl_XTS.RENVEVIACellHeight = 20
-        Me.tl_XTS.RENVEVIAColorLeft = System.Drawing.SystemColors.Control
-        Me.tl_XTS.RENVEVIAColorRight = System.Drawing.Color.White
-        Me.tl_XTS.RENVEVIAControlborder = 1
-        Me.tl_XTS.RENVEVIAControlPadding = 4
-        Me.tl_XTS.RENVEVIAHeightAdjust = 1
-        Me.tl_XTS.RENVEVIAPerformLayout = True
+        Me.tl_XTS.AFTCellHeight = 20
+        Me.tl_XTS.AFTColorLeft = System.Drawing.SystemColors.Control
+        Me.tl_XTS.AFTColorRight = System.Drawing.Color.White
+        Me.tl_XTS.AFTControlborder = 1
+        Me.tl_XTS.AFTControlPadding = 4
+        Me.tl_XTS.AFTHeightAdjust = 1
+        Me.tl_XTS.AFTPerformLayout = True
         Me.tl_XTS.BackColor = System.Drawing.Color.DarkGray
         Me.tl_XTS.ColumnCount = 2
         Me.tl_XTS.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Absolute, 148.0!))

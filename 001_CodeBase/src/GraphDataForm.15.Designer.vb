@@ -18,7 +18,7 @@ Partial Class GraphDataForm
     Friend WithEvents pnl_PVSPumpsListCommands As System.Windows.Forms.Panel
     Friend WithEvents cmb_PvSGenerationMethod As System.Windows.Forms.ComboBox
     Friend WithEvents btn_Apply As AFTButtonSplit
-    Friend WithEvents lbl_ProfileParameter As AFTTableLayoutLabelWithButton
+    Friend WithEvents lbl_ProfileParameter As RENVEVIATableLayoutLabelWithButton
     Friend WithEvents lbl_ProfilePipes As System.Windows.Forms.Label
     Public WithEvents cmb_ProfileParameters As AFTComboBox
     Friend WithEvents lbl_ProfilePathType As System.Windows.Forms.Label

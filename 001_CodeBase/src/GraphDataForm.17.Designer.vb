@@ -1,7 +1,7 @@
 Partial Class GraphDataForm
     Inherits System.Windows.Forms.Form
 
-    Public WithEvents lbl_TransientPipeParameterY1 As CodeBase.AFTTableLayoutLabelWithButton
+    Public WithEvents lbl_TransientPipeParameterY1 As CodeBase.RENVEVIATableLayoutLabelWithButton
     Public WithEvents CHK_TransientPipeDesignAlerts As System.Windows.Forms.CheckBox
     Public WithEvents pnl_TransientPipeSelect As System.Windows.Forms.Panel
     Friend WithEvents pnl_TransientPipeSelectBtns As System.Windows.Forms.Panel
@@ -11,10 +11,10 @@ Partial Class GraphDataForm
     Public WithEvents lbl_TransientPipeTimeFrame As System.Windows.Forms.Label
     Public WithEvents pnl_TransientPipeTimes As System.Windows.Forms.Panel
     Friend WithEvents pnl_TransientJunction As System.Windows.Forms.Panel
-    Friend WithEvents tl_TransientJunctions As CodeBase.AFTTableLayout
+    Friend WithEvents tl_TransientJunctions As CodeBase.RENVEVIATableLayout
     Public WithEvents lbl_TransientJunctionsDesignAlerts As System.Windows.Forms.Label
     Public WithEvents cmb_TransientJunctionsParameter As CodeBase.AFTComboBox
-    Public WithEvents lbl_TransientJunctionsParameterY1 As CodeBase.AFTTableLayoutLabelWithButton
+    Public WithEvents lbl_TransientJunctionsParameterY1 As CodeBase.RENVEVIATableLayoutLabelWithButton
     Public WithEvents lbl_TransientJunctionsTimeFrame As System.Windows.Forms.Label
     Public WithEvents chk_TransientJunctionsDesignAlerts As System.Windows.Forms.CheckBox
     Public WithEvents pnl_TransientJunctionsSelect As System.Windows.Forms.Panel
@@ -22,7 +22,7 @@ Partial Class GraphDataForm
     Friend WithEvents pnl_TransientJunctionsSelected As System.Windows.Forms.Panel
     Public WithEvents pnl_TransientJunctionsTimeAuto As System.Windows.Forms.Panel
     Friend WithEvents pnl_ForcesAll As System.Windows.Forms.Panel
-    Friend WithEvents tl_Forces As CodeBase.AFTTableLayout
+    Friend WithEvents tl_Forces As CodeBase.RENVEVIATableLayout
     Public WithEvents lbl_ForcesTimeFrame As System.Windows.Forms.Label
     Friend WithEvents Panel28 As System.Windows.Forms.Panel
     Friend WithEvents pnl_ForceSelected As System.Windows.Forms.Panel
@@ -45,12 +45,12 @@ Partial Class GraphDataForm
     Friend WithEvents pnl_TransientPipeY2 As System.Windows.Forms.Panel
     Public WithEvents cmb_TransientPipeParametersY2 As CodeBase.AFTComboBox
     Public WithEvents cmb_TransientPipeYUnitsY2 As CodeBase.AFTComboBox
-    Friend WithEvents AftTableLayout1 As CodeBase.AFTTableLayout
+    Friend WithEvents AftTableLayout1 As CodeBase.RENVEVIATableLayout
     Friend WithEvents pnl_TransientJctY2 As System.Windows.Forms.Panel
     Public WithEvents cmb_TransientJunctionsParameterY2 As CodeBase.AFTComboBox
     Public WithEvents cmb_TransientJunctionsY2Units As CodeBase.AFTComboBox
     Friend WithEvents pnl_TransientJctY1 As System.Windows.Forms.Panel
-    Friend WithEvents AftTableLayout2 As CodeBase.AFTTableLayout
+    Friend WithEvents AftTableLayout2 As CodeBase.RENVEVIATableLayout
     Public WithEvents Panel11 As System.Windows.Forms.Panel
     Public WithEvents lbl_TransientJunctions As System.Windows.Forms.Label
     Public WithEvents lbl_TransientJunctionsSelect As System.Windows.Forms.Label

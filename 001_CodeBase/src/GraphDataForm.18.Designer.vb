@@ -50,7 +50,7 @@ Partial Class GraphDataForm
     Friend WithEvents lbl_Stacked As System.Windows.Forms.Label
     Friend WithEvents tab_PFA As DevExpress.XtraTab.XtraTabPage
     Friend WithEvents Panel9 As System.Windows.Forms.Panel
-    Friend WithEvents AftTableLayout4 As AFTTableLayout
+    Friend WithEvents AftTableLayout4 As RENVEVIATableLayout
     Public WithEvents cmb_PFAPressureUnits As AFTComboBox
     Public WithEvents lbl_PFAPipeStationSelect As System.Windows.Forms.Label
     Public WithEvents pnl_PFAPipeStationSelected As System.Windows.Forms.Panel

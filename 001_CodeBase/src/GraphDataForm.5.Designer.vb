@@ -12,7 +12,7 @@ Partial Class GraphDataForm
         Me.btn_ForcesComponentsDefault = New System.Windows.Forms.Button
         Me.opt_DisplayPairs_ShowApplied = New System.Windows.Forms.RadioButton
         Me.opt_DisplayPairs_ShowAll = New System.Windows.Forms.RadioButton
-        Me.btn_Apply = New RENVEVIAButtonSplit
+        Me.btn_Apply = New AFTButtonSplit
         Me.mnu_Generate = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.mnuGenerate = New System.Windows.Forms.ToolStripMenuItem
         Me.mnuGenerateReset = New System.Windows.Forms.ToolStripMenuItem
@@ -711,13 +711,13 @@ Partial Class GraphDataForm
         '
         'tl_PvS
         '
-        Me.tl_PvS.RENVEVIACellHeight = 20
-        Me.tl_PvS.RENVEVIAColorLeft = System.Drawing.SystemColors.Control
-        Me.tl_PvS.RENVEVIAColorRight = System.Drawing.Color.White
-        Me.tl_PvS.RENVEVIAControlborder = 1
-        Me.tl_PvS.RENVEVIAControlPadding = 4
-        Me.tl_PvS.RENVEVIAHeightAdjust = 0
-        Me.tl_PvS.RENVEVIAPerformLayout = True
+        Me.tl_PvS.AFTCellHeight = 20
+        Me.tl_PvS.AFTColorLeft = System.Drawing.SystemColors.Control
+        Me.tl_PvS.AFTColorRight = System.Drawing.Color.White
+        Me.tl_PvS.AFTControlborder = 1
+        Me.tl_PvS.AFTControlPadding = 4
+        Me.tl_PvS.AFTHeightAdjust = 0
+        Me.tl_PvS.AFTPerformLayout = True
         Me.tl_PvS.BackColor = System.Drawing.Color.DarkGray
         Me.tl_PvS.ColumnCount = 2
         Me.tl_PvS.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Absolute, 158.0!))

@@ -407,13 +407,13 @@ Partial Class GraphDataForm
 		tvw_PVSMultiPump.Padding = New System.Windows.Forms.Padding(1, 0, 1, 0)
 		tvw_PVSMultiPump.Size = New System.Drawing.Size(431, 41)
 		tvw_PVSMultiPump.TabIndex = 4
-		tl_PVSTop.RENVEVIACellHeight = 20
-		tl_PVSTop.RENVEVIAColorLeft = System.Drawing.SystemColors.Control
-		tl_PVSTop.RENVEVIAColorRight = System.Drawing.Color.White
-		tl_PVSTop.RENVEVIAControlborder = 1
-		tl_PVSTop.RENVEVIAControlPadding = 4
-		tl_PVSTop.RENVEVIAHeightAdjust = 0
-		tl_PVSTop.RENVEVIAPerformLayout = True
+		tl_PVSTop.AFTCellHeight = 20
+		tl_PVSTop.AFTColorLeft = System.Drawing.SystemColors.Control
+		tl_PVSTop.AFTColorRight = System.Drawing.Color.White
+		tl_PVSTop.AFTControlborder = 1
+		tl_PVSTop.AFTControlPadding = 4
+		tl_PVSTop.AFTHeightAdjust = 0
+		tl_PVSTop.AFTPerformLayout = True
 		tl_PVSTop.BackColor = System.Drawing.Color.DarkGray
 		tl_PVSTop.ColumnCount = 2
 		tl_PVSTop.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Absolute, 158.0!))
@@ -561,13 +561,13 @@ Partial Class GraphDataForm
 		pnl_SystemCurve.Padding = New System.Windows.Forms.Padding(3)
 		pnl_SystemCurve.Size = New System.Drawing.Size(437, 29)
 		pnl_SystemCurve.TabIndex = 15
-		tl_System.RENVEVIACellHeight = 20
-		tl_System.RENVEVIAColorLeft = System.Drawing.SystemColors.Control
-		tl_System.RENVEVIAColorRight = System.Drawing.Color.White
-		tl_System.RENVEVIAControlborder = 1
-		tl_System.RENVEVIAControlPadding = 4
-		tl_System.RENVEVIAHeightAdjust = 1
-		tl_System.RENVEVIAPerformLayout = True
+		tl_System.AFTCellHeight = 20
+		tl_System.AFTColorLeft = System.Drawing.SystemColors.Control
+		tl_System.AFTColorRight = System.Drawing.Color.White
+		tl_System.AFTControlborder = 1
+		tl_System.AFTControlPadding = 4
+		tl_System.AFTHeightAdjust = 1
+		tl_System.AFTPerformLayout = True
 		tl_System.BackColor = System.Drawing.Color.DarkGray
 		tl_System.ColumnCount = 2
 		tl_System.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Absolute, 160.0!))

@@ -150,13 +150,13 @@ Partial Class GraphDataForm
         '
         'tl_Profile
         '
-        Me.tl_Profile.RENVEVIACellHeight = 20
-        Me.tl_Profile.RENVEVIAColorLeft = System.Drawing.SystemColors.Control
-        Me.tl_Profile.RENVEVIAColorRight = System.Drawing.Color.White
-        Me.tl_Profile.RENVEVIAControlborder = 1
-        Me.tl_Profile.RENVEVIAControlPadding = 4
-        Me.tl_Profile.RENVEVIAHeightAdjust = 1
-        Me.tl_Profile.RENVEVIAPerformLayout = True
+        Me.tl_Profile.AFTCellHeight = 20
+        Me.tl_Profile.AFTColorLeft = System.Drawing.SystemColors.Control
+        Me.tl_Profile.AFTColorRight = System.Drawing.Color.White
+        Me.tl_Profile.AFTControlborder = 1
+        Me.tl_Profile.AFTControlPadding = 4
+        Me.tl_Profile.AFTHeightAdjust = 1
+        Me.tl_Profile.AFTPerformLayout = True
         Me.tl_Profile.BackColor = System.Drawing.Color.DarkGray
         Me.tl_Profile.ColumnCount = 2
         Me.tl_Profile.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Absolute, 156.0!))
@@ -373,13 +373,13 @@ Partial Class GraphDataForm
         '
         'lbl_ProfileParameter
         '
-        Me.lbl_ProfileParameter.RENVEVIACollapseControlLeft = Me.lbl_ProfileParameterY2
-        Me.lbl_ProfileParameter.RENVEVIACollapseControlRight = Me.pnl_ProfileParameterY2
-        Me.lbl_ProfileParameter.RENVEVIACollapseText = "Parameter:"
-        Me.lbl_ProfileParameter.RENVEVIACollapseTip = "Show Secondary Y-Axis Parameter"
-        Me.lbl_ProfileParameter.RENVEVIADisplayAllItems = False
-        Me.lbl_ProfileParameter.RENVEVIAExpandText = "Primary Parameter:"
-        Me.lbl_ProfileParameter.RENVEVIAExpandTip = "Hide Secondary Y-Axis Parameter"
+        Me.lbl_ProfileParameter.AFTCollapseControlLeft = Me.lbl_ProfileParameterY2
+        Me.lbl_ProfileParameter.AFTCollapseControlRight = Me.pnl_ProfileParameterY2
+        Me.lbl_ProfileParameter.AFTCollapseText = "Parameter:"
+        Me.lbl_ProfileParameter.AFTCollapseTip = "Show Secondary Y-Axis Parameter"
+        Me.lbl_ProfileParameter.AFTDisplayAllItems = False
+        Me.lbl_ProfileParameter.AFTExpandText = "Primary Parameter:"
+        Me.lbl_ProfileParameter.AFTExpandTip = "Hide Secondary Y-Axis Parameter"
         Me.lbl_ProfileParameter.AFTListControl = Nothing
         Me.lbl_ProfileParameter.BackColor = System.Drawing.SystemColors.Control
         Me.lbl_ProfileParameter.Dock = System.Windows.Forms.DockStyle.Fill

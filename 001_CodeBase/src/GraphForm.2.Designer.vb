@@ -35,18 +35,18 @@ Partial Class GraphForm
     Friend WithEvents cmGraphObject As C1.Win.C1Command.C1ContextMenu
     Friend WithEvents tb_gr_LegendAlignLink As C1.Win.C1Command.C1CommandLink
     Friend WithEvents tb_gr_LegendAlign As C1.Win.C1Command.C1CommandControl
-    Friend WithEvents caMC As RENVEVIAContentAlign
+    Friend WithEvents caMC As AFTContentAlign
     Friend WithEvents tb_GR_LegendLink As C1.Win.C1Command.C1CommandLink
     Friend WithEvents pnlLegend As System.Windows.Forms.Panel
     Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
-    Friend WithEvents caMR As RENVEVIAContentAlign
-    Friend WithEvents caML As RENVEVIAContentAlign
-    Friend WithEvents caTC As RENVEVIAContentAlign
-    Friend WithEvents caBC As RENVEVIAContentAlign
-    Friend WithEvents caBR As RENVEVIAContentAlign
-    Friend WithEvents caBL As RENVEVIAContentAlign
-    Friend WithEvents caTR As RENVEVIAContentAlign
-    Friend WithEvents caTL As RENVEVIAContentAlign
+    Friend WithEvents caMR As AFTContentAlign
+    Friend WithEvents caML As AFTContentAlign
+    Friend WithEvents caTC As AFTContentAlign
+    Friend WithEvents caBC As AFTContentAlign
+    Friend WithEvents caBR As AFTContentAlign
+    Friend WithEvents caBL As AFTContentAlign
+    Friend WithEvents caTR As AFTContentAlign
+    Friend WithEvents caTL As AFTContentAlign
     Friend WithEvents pnlFont As System.Windows.Forms.Panel
     Friend WithEvents tbL As AFTTrackBar
     Friend WithEvents lblFont As System.Windows.Forms.Label

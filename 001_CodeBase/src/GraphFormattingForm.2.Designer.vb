@@ -208,13 +208,13 @@ Partial Class GraphFormattingForm
         '
         'RenveviaTableLayout1
         '
-        Me.RenveviaTableLayout1.RENVEVIACellHeight = 20
-        Me.RenveviaTableLayout1.RENVEVIAColorLeft = System.Drawing.SystemColors.Control
-        Me.RenveviaTableLayout1.RENVEVIAColorRight = System.Drawing.Color.White
-        Me.RenveviaTableLayout1.RENVEVIAControlborder = 1
-        Me.RenveviaTableLayout1.RENVEVIAControlPadding = 4
-        Me.RenveviaTableLayout1.RENVEVIAHeightAdjust = 1
-        Me.RenveviaTableLayout1.RENVEVIAPerformLayout = True
+        Me.RenveviaTableLayout1.AFTCellHeight = 20
+        Me.RenveviaTableLayout1.AFTColorLeft = System.Drawing.SystemColors.Control
+        Me.RenveviaTableLayout1.AFTColorRight = System.Drawing.Color.White
+        Me.RenveviaTableLayout1.AFTControlborder = 1
+        Me.RenveviaTableLayout1.AFTControlPadding = 4
+        Me.RenveviaTableLayout1.AFTHeightAdjust = 1
+        Me.RenveviaTableLayout1.AFTPerformLayout = True
         Me.RenveviaTableLayout1.BackColor = System.Drawing.Color.DarkGray
         Me.RenveviaTableLayout1.ColumnCount = 2
         Me.RenveviaTableLayout1.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Absolute, 104.0!))

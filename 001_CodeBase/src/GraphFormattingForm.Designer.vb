@@ -32,7 +32,7 @@ Partial Class GraphFormattingForm
     Friend WithEvents lblY2Axis As System.Windows.Forms.Label
     Friend WithEvents lblFont As System.Windows.Forms.Label
     Friend WithEvents Tab_Lines As DevExpress.XtraTab.XtraTabPage
-    Friend WithEvents AftTableLayout1 As CodeBase.AFTTableLayout
+    Friend WithEvents AftTableLayout1 As CodeBase.RENVEVIATableLayout
     Friend WithEvents Label20 As System.Windows.Forms.Label
     Friend WithEvents Panel15 As System.Windows.Forms.Panel
     Friend WithEvents Panel16 As System.Windows.Forms.Panel

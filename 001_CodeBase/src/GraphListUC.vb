@@ -1070,14 +1070,14 @@ Friend Class GraphListUC
             Windows.Forms.Application.DoEvents()
 
             Dim img As System.Drawing.Bitmap = CType(FORMGraph.GraphGetImage(Imaging.ImageFormat.Png), System.Drawing.Bitmap)
-            pgd.AFTCustomPrintObjects.Add(img)
+            pgd.RENVEVIACustomPrintObjects.Add(img)
 
             pgd.Margin = New Padding(10)
             ' Page settings come from PrintPageConfigs(4) and are written back, so they carry over
             ' to the next print.
-            pgd.AFTPageConfiguration = PrintPageConfigs(4).Clone()
-            pgd.AFTCustomPagePrinting = True
-            PrintPageConfigs(4) = pgd.AFTPageConfiguration.Clone()
+            pgd.RENVEVIAPageConfiguration = PrintPageConfigs(4).Clone()
+            pgd.RENVEVIACustomPagePrinting = True
+            PrintPageConfigs(4) = pgd.RENVEVIAPageConfiguration.Clone()
             pgd.Print()
 
             FormGraphTabber.TabbedView1.Controller.Close(FORMGraph.docTabMain)
@@ -1129,17 +1129,17 @@ Friend Class GraphListUC
 
                     'Tile
                     Dim img As System.Drawing.Bitmap = CType(FORMGraph.GraphGetImage(Imaging.ImageFormat.Png), System.Drawing.Bitmap)
-                    pgd.AFTCustomPrintObjects.Add(img)
+                    pgd.RENVEVIACustomPrintObjects.Add(img)
                     count += 1
                     tmpCancelForm.Visible = False
                 Next
 
                 pgd.Margin = New Padding(10)
-                pgd.AFTPageConfiguration = PrintPageConfigs(4).Clone()
-                pgd.AFTCustomPagePrinting = True
+                pgd.RENVEVIAPageConfiguration = PrintPageConfigs(4).Clone()
+                pgd.RENVEVIACustomPagePrinting = True
                 tmpCancelForm.Close()
 
-                PrintPageConfigs(4) = pgd.AFTPageConfiguration.Clone()
+                PrintPageConfigs(4) = pgd.RENVEVIAPageConfiguration.Clone()
 
                 pgd.Print()
                 FormGraphTabber.TabbedView1.Controller.Close(FORMGraph.docTabMain)

@@ -341,7 +341,7 @@ Public Class GraphTabber
             y.ParentKey = Parent.GraphGraphset.Name
             y.Level = 1
             Dim gsl As List(Of GraphForm) = Parent.GetGraphs
-            For Each g In gsl
+            For Each g As GraphForm In gsl
                 If g.GraphGraphset.ChangedFormat Then y.Changed = True
 
             Next
@@ -407,7 +407,7 @@ Public Class GraphTabber
 
                 Dim nd = CommonControls.FindTreeNodeByText(FORMMDI.GraphList.lst_Current, TilerUC.GraphTilerMainUC1.Graph.GraphGraphset.Name)
                 Dim changed As Boolean = False
-                For Each g In TilerUC.GraphTilerMainUC1.Graph.GetGraphs
+                For Each g As GraphForm In TilerUC.GraphTilerMainUC1.Graph.GetGraphs
                     If g.GraphGraphset.ChangedFormat Then changed = True
                 Next
                 x.Changed = changed

@@ -78,7 +78,6 @@ Partial Friend Class HeatExchanger
 	Private mvarLossMultipliers As RawDataSet 'relative diameter for heat exchanger fittings
     Private mvarOptimizeFlag As Integer 'flag is execution of optimization is turned on or off at this junction
 	
-    Public JctCostDBDesc As String 'special sizing descriptor for the junction cost model
 
     Public RefDensityType As refdensityEnum ' reference density type (None, Inlet, Exit, User)
     Public RefDensityUserValue As Single ' reference density (user-entered; this is the only value used in calculations)
@@ -121,21 +120,11 @@ Partial Friend Class HeatExchanger
     Public LinkThermalToHexIndex As Integer 'junction index of thermal node that a heat exchanger node may be linked to
 	'Flags that show the properties that a junction has
 	Public PrimaryLink As Boolean 'flag if the junction is the first junction in a pipe section
-    Public JctHasPipeValues As Boolean 'flag if the junction has pipe values in it
-    Public JctHasRestrictedArea As Boolean
-    Public JctHasCostData As Boolean
-    Public JctHasConstraints As Boolean 'flag is the junction has dynamic data
     Public JctTypeName As String    'type of junction
     Public JctTypeVerNum As Integer  'type of junction
-    Public JctSupportsSpecialCondition As Boolean
-    Public JctSupportsTransientDataInOutfile As Boolean
-    Public JctSupportsTransientData As Boolean
-    Public JctHasEvents As Boolean 'flag if the junction has events
-    Public JctDirectionalType As Boolean
     Public NumTransientDataTypes As Integer
     Public NumTransientOutput As Integer
     Private mvarTransientSpecialCondition As Integer
-    Public JctSupportsReferencePressure As Boolean
     Public ParentJctIndex As Integer
     Public NumJctTypePipes As Integer
     Private mvarMaxNumPipes As Integer
@@ -148,9 +137,6 @@ Partial Friend Class HeatExchanger
     Private mvarStoredSecondInletTemp As Single
 
     'Output Variables
-    Public OutputVolFlowAcc As Single 'accumulated volume flow rate
-    Public OutputMassFlowAcc As Single 'accumulated mass flow rate
-    Public OutputEnergyAcc As Single
     Public HeatRateSolver As Single
     Public HeatRateSteady As Single 'steady state heat transfer rate through the junction
     Public DischargeTemperatureSolver As Single

@@ -10,7 +10,7 @@ Partial Class InputPreferenceForm
     Public WithEvents FRA_ShowPipes As System.Windows.Forms.GroupBox
     Public WithEvents _FRM_TabFolder_1 As System.Windows.Forms.Panel
     Public WithEvents TAB_ShowSelected As C1.Win.C1Command.C1DockingTabPage
-    Public WithEvents GRD_DataChangeFormat As AFTGrid
+    Public WithEvents GRD_DataChangeFormat As RENVEVIAGrid
     Public WithEvents BTN_SelectHighlightColor As System.Windows.Forms.Button
     Public WithEvents CMB_DataChangeType As AFTComboBox
     Public WithEvents LBL_DataChangeType As System.Windows.Forms.Label

@@ -2,6 +2,11 @@ Option Compare Text
 
 Partial Module JUNCTION
 
+    ' Junction types (JctType numbers) this program does not have.
+    Private Const jbasVFD As Integer = JunctionTypeEnum.MaxJctType + 1
+    Private Const jbasPIDCtrlValve As Integer = JunctionTypeEnum.MaxJctType + 2
+    Private Const jbasBalVlv As Integer = JunctionTypeEnum.MaxJctType + 3
+
     ''' <summary>
     ''' Returns an empty string whenever slurry mode is off, whatever the type code. Codes outside 0
     ''' to 2 also give an empty string.
@@ -221,15 +226,15 @@ Partial Module JUNCTION
                 LocalList.AFTListAdd("", -1)
                 LocalList.AFTListAdd("=== SERVICE DURATION ===", -1)
 
-                ' ValArrowNull marks an unset service time. Units are appended only when a value
+                ' conNoServiceTime marks an unset service time. Units are appended only when a value
                 ' is set.
-                If .ServiceStart <> ValArrowNull Then
+                If .ServiceStart <> conNoServiceTime Then
                     LocalList.AFTListAdd("Start" & Chr(9) & ToSTR(.ServiceStart) & Chr(32) & .ServiceUnits, -1)
                 Else
                     LocalList.AFTListAdd("Start" & Chr(9) & "None", -1)
                 End If
 
-                If .ServiceEnd <> ValArrowNull Then
+                If .ServiceEnd <> conNoServiceTime Then
                     LocalList.AFTListAdd("End" & Chr(9) & ToSTR(.ServiceEnd) & Chr(32) & .ServiceUnits, -1)
                 Else
                     LocalList.AFTListAdd("End" & Chr(9) & "None", -1)
@@ -334,130 +339,130 @@ Partial Module JUNCTION
 
         Select Case LocalEvent
 
-            Case eventTime
+            Case eventEnum.eventTime
                 GetEventText = "Time Absolute"
                 Exit Function
 
-            Case eventDeltaTime
+            Case eventEnum.eventTimeDiff
                 GetEventText = "Time Difference"
                 Exit Function
 
-            Case eventPPipe
+            Case eventEnum.eventStaticPressure
                 GetEventText = "Pressure Static at Pipe"
                 Exit Function
 
-            Case eventPTPipe
+            Case eventEnum.eventStagPressure
                 GetEventText = "Pressure Stagnation at Pipe"
                 Exit Function
 
-            Case eventMFlow
+            Case eventEnum.eventMassFlow
                 GetEventText = "Mass Flow Rate in Pipe"
                 Exit Function
 
-            Case eventVFlow
+            Case eventEnum.eventVolFlow
                 GetEventText = "Volumetric Flow Rate in Pipe"
                 Exit Function
 
-            Case eventVel
+            Case eventEnum.eventVelocity
                 GetEventText = "Velocity in Pipe"
                 Exit Function
 
-            Case eventHGLPipe
+            Case eventEnum.eventHGL
                 Exit Function
 
-            Case eventEGLPipe
+            Case eventEnum.eventEGL
                 Exit Function
 
-            Case eventPump
-                If QualifiedEventsOnly And Not (NumberOfComponentTypes(jbasPmp) > 0) Then Exit Function
+            Case eventEnum.eventPumpSpeed
+                If QualifiedEventsOnly And Not (NumberOfComponentTypes(JunctionTypeEnum.PUMP) > 0) Then Exit Function
                 GetEventText = "Compressor/Fan Speed"
                 Exit Function
 
-            Case eventCkVlv
-                If QualifiedEventsOnly And Not (NumberOfComponentTypes(jbasCkVlv) > 0) Then Exit Function
+            Case eventEnum.eventCheckValve
+                If QualifiedEventsOnly And Not (NumberOfComponentTypes(JunctionTypeEnum.CHECK_VALVE) > 0) Then Exit Function
                 GetEventText = "Check Valve State"
                 Exit Function
 
-            Case eventPRV
-                If QualifiedEventsOnly And Not (NumberOfComponentTypes(jbasPRV) > 0) Then Exit Function
+            Case eventEnum.eventReliefValve
+                If QualifiedEventsOnly And Not (NumberOfComponentTypes(JunctionTypeEnum.RELIEF_VALVE) > 0) Then Exit Function
                 GetEventText = "Relief Valve State"
                 Exit Function
 
-            Case eventCtlVlv
-                If QualifiedEventsOnly And Not (NumberOfComponentTypes(jbasCV) > 0) Then Exit Function
+            Case eventEnum.eventControlValve
+                If QualifiedEventsOnly And Not (NumberOfComponentTypes(JunctionTypeEnum.CONTROL_VALVE) > 0) Then Exit Function
                 GetEventText = "Control Valve State"
                 Exit Function
 
-            Case eventPJct
+            Case eventEnum.eventJctDiffPress
                 GetEventText = "Pressure Static Diff. at Junction"
                 Exit Function
 
-            Case eventPTJct
+            Case eventEnum.eventJctDiffStagPress
                 GetEventText = "Pressure Stag. Diff. at Junction"
                 Exit Function
 
-            Case eventHGLJct
+            Case eventEnum.eventJctDiffHGL
                 Exit Function
 
-            Case eventEGLJct
+            Case eventEnum.eventJctDiffEGL
                 Exit Function
 
-            Case eventPPipes
+            Case eventEnum.eventPipeDiffPress
                 GetEventText = "Pressure Static Diff. Between Pipes"
                 Exit Function
 
-            Case eventPTPipes
+            Case eventEnum.eventPipeDiffStagPress
                 GetEventText = "Pressure Stag. Diff. Between Pipes"
                 Exit Function
 
-            Case eventHGLPipes
+            Case eventEnum.eventPipeDiffHGL
                 Exit Function
 
-            Case eventEGLPipes
+            Case eventEnum.eventPipeDiffEGL
                 Exit Function
 
-            Case eventSprayDischarge
-                If QualifiedEventsOnly And Not (NumberOfComponentTypes(jbasSpray) > 0) Then Exit Function
+            Case eventEnum.eventSprayOutflow
+                If QualifiedEventsOnly And Not (NumberOfComponentTypes(JunctionTypeEnum.SPRAY) > 0) Then Exit Function
                 GetEventText = "Spray Discharge Outflow"
                 Exit Function
 
-            Case eventPressure
+            Case eventEnum.eventReservoirSurfacePressure
                 ' Tank pressure and all three reservoir events qualify on the tank component
                 ' count.
-                If QualifiedEventsOnly And Not (NumberOfComponentTypes(jbasTank) > 0) Then Exit Function
+                If QualifiedEventsOnly And Not (NumberOfComponentTypes(JunctionTypeEnum.TANK) > 0) Then Exit Function
                 GetEventText = "Tank Pressure"
                 Exit Function
 
-            Case eventElevLiq
-                If QualifiedEventsOnly And Not (NumberOfComponentTypes(jbasTank) > 0) Then Exit Function
+            Case eventEnum.eventReservoirGradeline
+                If QualifiedEventsOnly And Not (NumberOfComponentTypes(JunctionTypeEnum.TANK) > 0) Then Exit Function
                 GetEventText = "Reservoir Surface Elevation"
                 Exit Function
 
 
-            Case eventH
-                If QualifiedEventsOnly And Not (NumberOfComponentTypes(jbasTank) > 0) Then Exit Function
+            Case eventEnum.eventReservoirLiquidHeight
+                If QualifiedEventsOnly And Not (NumberOfComponentTypes(JunctionTypeEnum.TANK) > 0) Then Exit Function
                 GetEventText = "Reservoir Liquid Height"
                 Exit Function
 
-            Case eventVLiq
-                If QualifiedEventsOnly And Not (NumberOfComponentTypes(jbasTank) > 0) Then Exit Function
+            Case eventEnum.eventReservoirLiquidVolume
+                If QualifiedEventsOnly And Not (NumberOfComponentTypes(JunctionTypeEnum.TANK) > 0) Then Exit Function
                 GetEventText = "Reservoir Liquid Volume"
                 Exit Function
 
-            Case eventPercentOpen
+            Case eventEnum.eventValvePercentOpen
                 ' Qualifies if the model has any control, manual or balancing valve.
-                If QualifiedEventsOnly And Not ((NumberOfComponentTypes(jbasCV) > 0) Or (NumberOfComponentTypes(jbasManVlv) > 0) Or (NumberOfComponentTypes(jbasBalVlv) > 0)) Then Exit Function
+                If QualifiedEventsOnly And Not ((NumberOfComponentTypes(JunctionTypeEnum.CONTROL_VALVE) > 0) Or (NumberOfComponentTypes(JunctionTypeEnum.VALVE) > 0) Or (NumberOfComponentTypes(jbasBalVlv) > 0)) Then Exit Function
                 GetEventText = "Valve Open Percent"
                 Exit Function
 
-            Case eventCv
+            Case eventEnum.eventValveCv
                 ' Cv and Kv qualify on any manual, control, check or relief valve.
-                If QualifiedEventsOnly And Not ((NumberOfComponentTypes(jbasManVlv) > 0) Or (NumberOfComponentTypes(jbasCV) > 0) Or (NumberOfComponentTypes(jbasCkVlv) > 0) Or (NumberOfComponentTypes(jbasPRV) > 0)) Then Exit Function
+                If QualifiedEventsOnly And Not ((NumberOfComponentTypes(JunctionTypeEnum.VALVE) > 0) Or (NumberOfComponentTypes(JunctionTypeEnum.CONTROL_VALVE) > 0) Or (NumberOfComponentTypes(JunctionTypeEnum.CHECK_VALVE) > 0) Or (NumberOfComponentTypes(JunctionTypeEnum.RELIEF_VALVE) > 0)) Then Exit Function
                 GetEventText = "Cv"
                 Exit Function
 
-            Case eventKv
-                If QualifiedEventsOnly And Not ((NumberOfComponentTypes(jbasManVlv) > 0) Or (NumberOfComponentTypes(jbasCV) > 0) Or (NumberOfComponentTypes(jbasCkVlv) > 0) Or (NumberOfComponentTypes(jbasPRV) > 0)) Then Exit Function
+            Case eventEnum.eventValveKv
+                If QualifiedEventsOnly And Not ((NumberOfComponentTypes(JunctionTypeEnum.VALVE) > 0) Or (NumberOfComponentTypes(JunctionTypeEnum.CONTROL_VALVE) > 0) Or (NumberOfComponentTypes(JunctionTypeEnum.CHECK_VALVE) > 0) Or (NumberOfComponentTypes(JunctionTypeEnum.RELIEF_VALVE) > 0)) Then Exit Function
                 GetEventText = "Kv"
                 Exit Function
 

@@ -2,6 +2,22 @@ Option Compare Text
 
 Partial Module JUNCTION
 
+    ' Junction types offered for an event's first object (JctType numbers).
+    Private Enum enumJunctionTypes
+        NodeReservoir = JunctionTypeEnum.TANK
+        ControlValve = JunctionTypeEnum.CONTROL_VALVE
+        CheckValve = JunctionTypeEnum.CHECK_VALVE
+        NodeSpray = JunctionTypeEnum.SPRAY
+        Pump = JunctionTypeEnum.PUMP
+        ReliefValve = JunctionTypeEnum.RELIEF_VALVE
+    End Enum
+
+    ' Valve states as listed by LoadValveStatesinCombo (the item values).
+    Private Enum PipeConst
+        cValveOpen = 0
+        cValveClosed = 1
+    End Enum
+
     ''' <summary>
     ''' Load fields for the selected event
     ''' </summary>
@@ -58,7 +74,7 @@ Partial Module JUNCTION
                             .cLBL_EventValue_FirstEvent.Visible = True
                             .cTXT_EventValue_FirstEvent.Visible = True
                             .cCMB_EventValueUnits_FirstEvent.Visible = True
-                            LoadUnitsInCombo(.cCMB_EventValueUnits_FirstEvent, UnitInfo.Base_Units_Enum.UnitsTypeTime)
+                            LoadUnitsInControl(.cCMB_EventValueUnits_FirstEvent, TIME_UNITS)
 
                         Case 1
                             'operator label and combo box
@@ -70,7 +86,7 @@ Partial Module JUNCTION
                             .cLBL_EventValue_SecondEvent.Visible = True
                             .cTXT_EventValue_SecondEvent.Visible = True
                             .cCMB_EventValueUnits_SecondEvent.Visible = True
-                            LoadUnitsInCombo(.cCMB_EventValueUnits_SecondEvent, UnitInfo.Base_Units_Enum.UnitsTypeTime)
+                            LoadUnitsInControl(.cCMB_EventValueUnits_SecondEvent, TIME_UNITS)
                     End Select
                 ' Static and stagnation pressure triggers share one layout, with pressure units at
                 ' a pipe location.
@@ -86,7 +102,7 @@ Partial Module JUNCTION
                             .cLBL_EventValue_FirstEvent.Visible = True
                             .cTXT_EventValue_FirstEvent.Visible = True
                             .cCMB_EventValueUnits_FirstEvent.Visible = True
-                            LoadUnitsInCombo(.cCMB_EventValueUnits_FirstEvent, UnitInfo.Base_Units_Enum.UnitsTypePressure)
+                            LoadUnitsInControl(.cCMB_EventValueUnits_FirstEvent, PRESSURE_UNITS)
 
                             'location label and combo box
                             'First pipe node and location
@@ -113,7 +129,7 @@ Partial Module JUNCTION
                             .cLBL_EventValue_SecondEvent.Visible = True
                             .cTXT_EventValue_SecondEvent.Visible = True
                             .cCMB_EventValueUnits_SecondEvent.Visible = True
-                            LoadUnitsInCombo(.cCMB_EventValueUnits_SecondEvent, UnitInfo.Base_Units_Enum.UnitsTypePressure)
+                            LoadUnitsInControl(.cCMB_EventValueUnits_SecondEvent, PRESSURE_UNITS)
 
                             'location label and combo box
                             'First pipe node and location
@@ -138,7 +154,7 @@ Partial Module JUNCTION
                             .cLBL_EventValue_FirstEvent.Visible = True
                             .cTXT_EventValue_FirstEvent.Visible = True
                             .cCMB_EventValueUnits_FirstEvent.Visible = True
-                            LoadUnitsInCombo(.cCMB_EventValueUnits_FirstEvent, UnitInfo.Base_Units_Enum.UnitsTypeFlow)
+                            LoadUnitsInControl(.cCMB_EventValueUnits_FirstEvent, MASSFLOWRATE_UNITS)
 
                             'location label and combo box
                             'First pipe node and location
@@ -159,7 +175,7 @@ Partial Module JUNCTION
                             .cLBL_EventValue_SecondEvent.Visible = True
                             .cTXT_EventValue_SecondEvent.Visible = True
                             .cCMB_EventValueUnits_SecondEvent.Visible = True
-                            LoadUnitsInCombo(.cCMB_EventValueUnits_SecondEvent, UnitInfo.Base_Units_Enum.UnitsTypeFlow)
+                            LoadUnitsInControl(.cCMB_EventValueUnits_SecondEvent, MASSFLOWRATE_UNITS)
 
                             'location label and combo box
                             'First pipe node and location
@@ -185,7 +201,7 @@ Partial Module JUNCTION
                             .cLBL_EventValue_FirstEvent.Visible = True
                             .cTXT_EventValue_FirstEvent.Visible = True
                             .cCMB_EventValueUnits_FirstEvent.Visible = True
-                            LoadUnitsInCombo(.cCMB_EventValueUnits_FirstEvent, UnitInfo.Base_Units_Enum.UnitsTypeVolFlow)
+                            LoadUnitsInControl(.cCMB_EventValueUnits_FirstEvent, VOLFLOWRATE_UNITS)
 
                             'location label and combo box
                             'First pipe node and location
@@ -207,7 +223,7 @@ Partial Module JUNCTION
                             .cLBL_EventValue_SecondEvent.Visible = True
                             .cTXT_EventValue_SecondEvent.Visible = True
                             .cCMB_EventValueUnits_SecondEvent.Visible = True
-                            LoadUnitsInCombo(.cCMB_EventValueUnits_SecondEvent, UnitInfo.Base_Units_Enum.UnitsTypeVolFlow)
+                            LoadUnitsInControl(.cCMB_EventValueUnits_SecondEvent, VOLFLOWRATE_UNITS)
 
                             'location label and combo box
                             'First pipe node and location
@@ -232,7 +248,7 @@ Partial Module JUNCTION
                             .cLBL_EventValue_FirstEvent.Visible = True
                             .cTXT_EventValue_FirstEvent.Visible = True
                             .cCMB_EventValueUnits_FirstEvent.Visible = True
-                            LoadUnitsInCombo(.cCMB_EventValueUnits_FirstEvent, UnitInfo.Base_Units_Enum.UnitsTypeVelocity)
+                            LoadUnitsInControl(.cCMB_EventValueUnits_FirstEvent, VELOCITY_UNITS)
 
                             'location label and combo box
                             'First pipe node and location
@@ -253,7 +269,7 @@ Partial Module JUNCTION
                             .cLBL_EventValue_SecondEvent.Visible = True
                             .cTXT_EventValue_SecondEvent.Visible = True
                             .cCMB_EventValueUnits_SecondEvent.Visible = True
-                            LoadUnitsInCombo(.cCMB_EventValueUnits_SecondEvent, UnitInfo.Base_Units_Enum.UnitsTypeVelocity)
+                            LoadUnitsInControl(.cCMB_EventValueUnits_SecondEvent, VELOCITY_UNITS)
 
                             'location label and combo box
                             'First pipe node and location
@@ -278,7 +294,7 @@ Partial Module JUNCTION
                             .cLBL_EventValue_FirstEvent.Visible = True
                             .cTXT_EventValue_FirstEvent.Visible = True
                             .cCMB_EventValueUnits_FirstEvent.Visible = True
-                            LoadUnitsInCombo(.cCMB_EventValueUnits_FirstEvent, UnitInfo.Base_Units_Enum.UnitsTypeLength)
+                            LoadUnitsInControl(.cCMB_EventValueUnits_FirstEvent, LENGTH_UNITS)
 
                             'location label and combo box
                             'First pipe node and location
@@ -299,7 +315,7 @@ Partial Module JUNCTION
                             .cLBL_EventValue_SecondEvent.Visible = True
                             .cTXT_EventValue_SecondEvent.Visible = True
                             .cCMB_EventValueUnits_SecondEvent.Visible = True
-                            LoadUnitsInCombo(.cCMB_EventValueUnits_SecondEvent, UnitInfo.Base_Units_Enum.UnitsTypeLength)
+                            LoadUnitsInControl(.cCMB_EventValueUnits_SecondEvent, LENGTH_UNITS)
 
                             'location label and combo box
                             'First pipe node and location
@@ -325,7 +341,7 @@ Partial Module JUNCTION
                             .cTXT_EventValue_FirstEvent.Visible = True
                             .cCMB_EventValueUnits_FirstEvent.Visible = True
                             ' Pump speed is entered with the dimensionless unit list.
-                            LoadUnitsInCombo(.cCMB_EventValueUnits_FirstEvent, UnitInfo.Base_Units_Enum.UnitsTypeDimensionless)
+                            LoadUnitsInControl(.cCMB_EventValueUnits_FirstEvent, PERCENT_UNITS)
 
                             'Pump
                             .cLBL_EventFirstObject_FirstEvent.Text = "Pump:"
@@ -348,7 +364,7 @@ Partial Module JUNCTION
                             .cLBL_EventValue_SecondEvent.Visible = True
                             .cTXT_EventValue_SecondEvent.Visible = True
                             .cCMB_EventValueUnits_SecondEvent.Visible = True
-                            LoadUnitsInCombo(.cCMB_EventValueUnits_SecondEvent, UnitInfo.Base_Units_Enum.UnitsTypeDimensionless)
+                            LoadUnitsInControl(.cCMB_EventValueUnits_SecondEvent, PERCENT_UNITS)
 
                             'Pump
                             .cLBL_EventFirstObject_SecondEvent.Text = "Pump:"
@@ -370,7 +386,7 @@ Partial Module JUNCTION
                             .cCMB_EventOperator_FirstEvent.Visible = True
                             Call LoadValveStatesinCombo(.cCMB_EventOperator_FirstEvent, False)
                             ' Valve state triggers reuse the operator combo to hold valve states,
-                            ' not comparison operators. The open state is looked up by name. A
+                            ' not comparison operators. The open state is looked up by its state number. A
                             ' negative result means it was not found in the list.
                             .cCMB_EventOperator_FirstEvent.SelectedIndex = .cCMB_EventOperator_FirstEvent.AFTListGetIndex(PipeConst.cValveOpen)
                             ' Falling back to the first entry keeps some state selected when the
@@ -518,7 +534,7 @@ Partial Module JUNCTION
                             .cLBL_EventValue_FirstEvent.Visible = True
                             .cTXT_EventValue_FirstEvent.Visible = True
                             .cCMB_EventValueUnits_FirstEvent.Visible = True
-                            LoadUnitsInCombo(.cCMB_EventValueUnits_FirstEvent, 11)
+                            LoadUnitsInControl(.cCMB_EventValueUnits_FirstEvent, 11)
 
                             'First Junction
                             .cLBL_EventFirstObject_FirstEvent.Visible = True
@@ -543,7 +559,7 @@ Partial Module JUNCTION
                             .cLBL_EventValue_SecondEvent.Visible = True
                             .cTXT_EventValue_SecondEvent.Visible = True
                             .cCMB_EventValueUnits_SecondEvent.Visible = True
-                            LoadUnitsInCombo(.cCMB_EventValueUnits_SecondEvent, 11)
+                            LoadUnitsInControl(.cCMB_EventValueUnits_SecondEvent, 11)
 
                             ' Second Junction
                             .cLBL_EventFirstObject_SecondEvent.Visible = True
@@ -568,7 +584,7 @@ Partial Module JUNCTION
                             .cLBL_EventValue_FirstEvent.Visible = True
                             .cTXT_EventValue_FirstEvent.Visible = True
                             .cCMB_EventValueUnits_FirstEvent.Visible = True
-                            LoadUnitsInCombo(.cCMB_EventValueUnits_FirstEvent, UnitInfo.Base_Units_Enum.UnitsTypeLength)
+                            LoadUnitsInControl(.cCMB_EventValueUnits_FirstEvent, LENGTH_UNITS)
 
                             'First Junction
                             .cLBL_EventFirstObject_FirstEvent.Visible = True
@@ -592,7 +608,7 @@ Partial Module JUNCTION
                             .cLBL_EventValue_SecondEvent.Visible = True
                             .cTXT_EventValue_SecondEvent.Visible = True
                             .cCMB_EventValueUnits_SecondEvent.Visible = True
-                            LoadUnitsInCombo(.cCMB_EventValueUnits_SecondEvent, UnitInfo.Base_Units_Enum.UnitsTypeLength)
+                            LoadUnitsInControl(.cCMB_EventValueUnits_SecondEvent, LENGTH_UNITS)
 
                             'Second Junction
                             .cLBL_EventFirstObject_SecondEvent.Visible = True
@@ -619,7 +635,7 @@ Partial Module JUNCTION
                             .cLBL_EventValue_FirstEvent.Visible = True
                             .cTXT_EventValue_FirstEvent.Visible = True
                             .cCMB_EventValueUnits_FirstEvent.Visible = True
-                            LoadUnitsInCombo(.cCMB_EventValueUnits_FirstEvent, 11)
+                            LoadUnitsInControl(.cCMB_EventValueUnits_FirstEvent, 11)
 
                             'First pipe node and location
                             Call LoadLocationsinCombo(.cCMB_EventFirstLocation_FirstEvent)
@@ -653,7 +669,7 @@ Partial Module JUNCTION
                             .cLBL_EventValue_SecondEvent.Visible = True
                             .cTXT_EventValue_SecondEvent.Visible = True
                             .cCMB_EventValueUnits_SecondEvent.Visible = True
-                            LoadUnitsInCombo(.cCMB_EventValueUnits_SecondEvent, 11)
+                            LoadUnitsInControl(.cCMB_EventValueUnits_SecondEvent, 11)
 
                             'First pipe node and location
                             Call LoadLocationsinCombo(.cCMB_EventFirstLocation_SecondEvent)
@@ -688,7 +704,7 @@ Partial Module JUNCTION
                             .cTXT_EventValue_FirstEvent.Visible = True
                             .cCMB_EventValueUnits_FirstEvent.Visible = True
                             ' HGL and EGL differences between pipes are expressed as lengths.
-                            LoadUnitsInCombo(.cCMB_EventValueUnits_FirstEvent, UnitInfo.Base_Units_Enum.UnitsTypeLength)
+                            LoadUnitsInControl(.cCMB_EventValueUnits_FirstEvent, LENGTH_UNITS)
 
                             'First pipe node and location
                             Call LoadLocationsinCombo(.cCMB_EventFirstLocation_FirstEvent)
@@ -717,7 +733,7 @@ Partial Module JUNCTION
                             .cLBL_EventValue_SecondEvent.Visible = True
                             .cTXT_EventValue_SecondEvent.Visible = True
                             .cCMB_EventValueUnits_SecondEvent.Visible = True
-                            LoadUnitsInCombo(.cCMB_EventValueUnits_SecondEvent, UnitInfo.Base_Units_Enum.UnitsTypeLength)
+                            LoadUnitsInControl(.cCMB_EventValueUnits_SecondEvent, LENGTH_UNITS)
 
                             'First pipe node and location
                             Call LoadLocationsinCombo(.cCMB_EventFirstLocation_SecondEvent)
@@ -750,7 +766,7 @@ Partial Module JUNCTION
                             .cTXT_EventValue_FirstEvent.Visible = True
                             .cCMB_EventValueUnits_FirstEvent.Visible = True
                             ' Spray outflow is measured as a volumetric flow at a spray junction.
-                            LoadUnitsInCombo(.cCMB_EventValueUnits_FirstEvent, UnitInfo.Base_Units_Enum.UnitsTypeVolFlow)
+                            LoadUnitsInControl(.cCMB_EventValueUnits_FirstEvent, VOLFLOWRATE_UNITS)
 
                             'First Junction
                             .cLBL_EventFirstObject_FirstEvent.Visible = True
@@ -774,7 +790,7 @@ Partial Module JUNCTION
                             .cLBL_EventValue_SecondEvent.Visible = True
                             .cTXT_EventValue_SecondEvent.Visible = True
                             .cCMB_EventValueUnits_SecondEvent.Visible = True
-                            LoadUnitsInCombo(.cCMB_EventValueUnits_SecondEvent, UnitInfo.Base_Units_Enum.UnitsTypeVolFlow)
+                            LoadUnitsInControl(.cCMB_EventValueUnits_SecondEvent, VOLFLOWRATE_UNITS)
 
                             ' Second Junction
                             .cLBL_EventFirstObject_SecondEvent.Visible = True
@@ -799,7 +815,7 @@ Partial Module JUNCTION
                             .cCMB_EventValueUnits_FirstEvent.Visible = True
                             ' Reservoir gradeline and liquid height share length units and the
                             ' reservoir-only junction list.
-                            LoadUnitsInCombo(.cCMB_EventValueUnits_FirstEvent, UnitInfo.Base_Units_Enum.UnitsTypeLength)
+                            LoadUnitsInControl(.cCMB_EventValueUnits_FirstEvent, LENGTH_UNITS)
 
                             'First Junction
                             .cLBL_EventFirstObject_FirstEvent.Visible = True
@@ -821,7 +837,7 @@ Partial Module JUNCTION
                             .cLBL_EventValue_SecondEvent.Visible = True
                             .cTXT_EventValue_SecondEvent.Visible = True
                             .cCMB_EventValueUnits_SecondEvent.Visible = True
-                            LoadUnitsInCombo(.cCMB_EventValueUnits_SecondEvent, UnitInfo.Base_Units_Enum.UnitsTypeLength)
+                            LoadUnitsInControl(.cCMB_EventValueUnits_SecondEvent, LENGTH_UNITS)
 
                             'Second Junction
                             .cLBL_EventFirstObject_SecondEvent.Visible = True
@@ -848,7 +864,7 @@ Partial Module JUNCTION
                             .cCMB_EventValueUnits_FirstEvent.Visible = True
                             ' Reservoir liquid volume uses volume units, but it offers the same
                             ' reservoir list as the height triggers.
-                            LoadUnitsInCombo(.cCMB_EventValueUnits_FirstEvent, UnitInfo.Base_Units_Enum.UnitsTypeVolume)
+                            LoadUnitsInControl(.cCMB_EventValueUnits_FirstEvent, VOLUME_UNITS)
 
                             'First Junction
                             .cLBL_EventFirstObject_FirstEvent.Visible = True
@@ -870,7 +886,7 @@ Partial Module JUNCTION
                             .cLBL_EventValue_SecondEvent.Visible = True
                             .cTXT_EventValue_SecondEvent.Visible = True
                             .cCMB_EventValueUnits_SecondEvent.Visible = True
-                            LoadUnitsInCombo(.cCMB_EventValueUnits_SecondEvent, UnitInfo.Base_Units_Enum.UnitsTypeVolume)
+                            LoadUnitsInControl(.cCMB_EventValueUnits_SecondEvent, VOLUME_UNITS)
 
                             'First Junction
                             .cLBL_EventFirstObject_SecondEvent.Visible = True
@@ -897,7 +913,7 @@ Partial Module JUNCTION
                             .cCMB_EventValueUnits_FirstEvent.Visible = True
                             ' Reservoir surface pressure uses pressure units with the reservoir
                             ' list.
-                            LoadUnitsInCombo(.cCMB_EventValueUnits_FirstEvent, UnitInfo.Base_Units_Enum.UnitsTypePressure)
+                            LoadUnitsInControl(.cCMB_EventValueUnits_FirstEvent, PRESSURE_UNITS)
 
                             'First Junction
                             .cLBL_EventFirstObject_FirstEvent.Visible = True
@@ -919,7 +935,7 @@ Partial Module JUNCTION
                             .cLBL_EventValue_SecondEvent.Visible = True
                             .cTXT_EventValue_SecondEvent.Visible = True
                             .cCMB_EventValueUnits_SecondEvent.Visible = True
-                            LoadUnitsInCombo(.cCMB_EventValueUnits_SecondEvent, UnitInfo.Base_Units_Enum.UnitsTypePressure)
+                            LoadUnitsInControl(.cCMB_EventValueUnits_SecondEvent, PRESSURE_UNITS)
 
                             'First Junction
                             .cLBL_EventFirstObject_SecondEvent.Visible = True
@@ -945,7 +961,7 @@ Partial Module JUNCTION
                             .cTXT_EventValue_FirstEvent.Visible = True
                             .cCMB_EventValueUnits_FirstEvent.Visible = True
                             ' Percent open is entered with the dimensionless unit list.
-                            LoadUnitsInCombo(.cCMB_EventValueUnits_FirstEvent, UnitInfo.Base_Units_Enum.UnitsTypeDimensionless)
+                            LoadUnitsInControl(.cCMB_EventValueUnits_FirstEvent, PERCENT_UNITS)
 
                             'First Junction
                             .cLBL_EventFirstObject_FirstEvent.Visible = True
@@ -975,7 +991,7 @@ Partial Module JUNCTION
                             .cLBL_EventValue_SecondEvent.Visible = True
                             .cTXT_EventValue_SecondEvent.Visible = True
                             .cCMB_EventValueUnits_SecondEvent.Visible = True
-                            LoadUnitsInCombo(.cCMB_EventValueUnits_SecondEvent, UnitInfo.Base_Units_Enum.UnitsTypeDimensionless)
+                            LoadUnitsInControl(.cCMB_EventValueUnits_SecondEvent, PERCENT_UNITS)
 
                             'First Junction
                             .cLBL_EventFirstObject_SecondEvent.Visible = True

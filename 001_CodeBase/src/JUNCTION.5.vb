@@ -732,7 +732,7 @@ Partial Module JUNCTION
 
 
 
-    Public Sub ReloadAllJctIcons(ByVal wrkspace As RENVEVIADiagram)
+    Public Sub ReloadAllJctIcons(ByVal wrkspace As AFTDiagram)
 
         Dim ctr As Integer
 

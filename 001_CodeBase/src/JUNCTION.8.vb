@@ -5,6 +5,38 @@ Option Explicit On
 Imports System.Drawing.Printing
 Partial Module JUNCTION
 
+    ' Base area choices (BaseAreaType), as GlobalMod.BaseAreaTypeEnum.
+    Private Enum solnModelAreaOptionsEnum
+        bamUpstream = BaseAreaTypeEnum.baseareaUpstream
+        bamDownstream = BaseAreaTypeEnum.baseareaDownstream
+        bamUserDefinedArea = BaseAreaTypeEnum.baseareaUserArea
+        bamUserDefinedDiameter = BaseAreaTypeEnum.baseareaUserDiameter
+        bamUserEnter = BaseAreaTypeEnum.baseareaUpstreamReduced
+        bamReducedDownstream = BaseAreaTypeEnum.baseareaDownstreamReduced
+    End Enum
+
+    ' Turbine operation modes.
+    Private Enum solnTurbineTypeEnum
+        trbnNone = 0
+        trbnNormal = 1
+        trbnStartup = 2
+        trbnShutdown = 3
+    End Enum
+
+    ' Valve loss models given by a curve or a discharge coefficient.
+    Private Enum solnJunctionEnum
+        jncBarrel = 1
+        jncUserCvCurve = 2
+        jncWallDischargeCoefficient = 3
+    End Enum
+
+    ' Tank kinds.
+    Private Enum solnTankTypeEnum
+        tnkInfinite = 0
+        tnkFinite = 1
+        tnkFiniteClosed = 2
+    End Enum
+
     ' RevisionHistory Module starts ------------------------------------------------------------
     '            249 12JUN96 bug 601 JctType Match and Labeling altered
     '            462 4MAY97 Removed adj from KcWeir

@@ -2,6 +2,119 @@ Option Compare Text
 
 Partial Module JUNCTION
 
+    ' Transient event messages of all junctions in the order they occur (CJctCommon.AddTransientMessage):
+    ' the message, the junction number and the time.
+    Public NumEventMessagesAllJcts As Integer
+    Public EventMessagesByTime() As String
+    Public EventJctNumberByTime() As Integer
+    Public EventMessagesActualTime() As Single
+
+    ' Junction type numbers (CJctCommon.JctType) under their short names; Gain is the last type.
+    Public Enum eJctType
+        Branch = JunctionTypeEnum.BRANCH
+        Tank = JunctionTypeEnum.TANK
+        FlowKnown = JunctionTypeEnum.FLOW_KNOWN
+        PresKnown = JunctionTypeEnum.PRESSURE_KNOWN
+        AreaChange = JunctionTypeEnum.AREA_CHANGE
+        Elbow = JunctionTypeEnum.ELBOW
+        TeeWye = JunctionTypeEnum.TEE_AND_WYE
+        Valve = JunctionTypeEnum.VALVE
+        ControlValve = JunctionTypeEnum.CONTROL_VALVE
+        CheckValve = JunctionTypeEnum.CHECK_VALVE
+        DeadEnd = JunctionTypeEnum.DEAD_END
+        Orifice = JunctionTypeEnum.ORIFICE
+        Venturi = JunctionTypeEnum.VENTURI
+        Screen = JunctionTypeEnum.SCREEN_LOSS
+        HeatExch = JunctionTypeEnum.HEAT_EXCH
+        Spray = JunctionTypeEnum.SPRAY
+        SprayJct = JunctionTypeEnum.SPRAY
+        Pump = JunctionTypeEnum.PUMP
+        GenComp = JunctionTypeEnum.GENCOMP
+        ReliefValve = JunctionTypeEnum.RELIEF_VALVE
+        Separator = JunctionTypeEnum.SEPARATOR_JCT
+        ThreeWayValve = JunctionTypeEnum.THREE_WAY_VALVE
+        Gain = JunctionTypeEnum.MaxJctType
+    End Enum
+
+    ' Heat exchanger models (CJctHeatExch.HexType), as GlobalMod.HexEnum.
+    Private Enum HeatExchType
+        HeatExch_specifiedHeatRate = HexEnum.HexHeatInConstant
+        HeatExch_Parallel = HexEnum.HexParallelFlow
+        HeatExch_CounterFlow = HexEnum.HexCounterFlow
+        HeatExch_XFlow_BothUnmixed = HexEnum.HexCrossFlowBothUnmixed
+        HeatExch_XFlow_SystemMixed = HexEnum.HexCrossFlowSystemMixed
+        HeatExch_XFlow_SecondaryMixed = HexEnum.HexCrossFlowSecondaryMixed
+        HeatExch_ShellAndTube_1_Times2 = HexEnum.HexShellOnePassTubeTwoPass
+        HeatExch_Controlled_TdownH = HexEnum.HexControlledDischargeTempStatic
+        HeatExch_Controlled_TdownHstag = HexEnum.HexControlledDischargeTempStag
+        HeatExch_ShellAndTube_2_Times4 = HexEnum.HexShellTwoPassTubeFourPass
+        HeatExch_Temp_Stagnation = HexEnum.HexTemperatureStagRise
+        HeatExch_Enth_Stagnation = HexEnum.HexEnthalpyStagRise
+        HeatExch_specifiedHeatRate_VS_Flow = HexEnum.HexHeatInVariable
+    End Enum
+
+    ' Bend types (CJctElbow.ElbowType) and screen types (CJctScreen.ScreenType) with a calculated K.
+    Private Enum LossType
+        BendSmooth = 0
+        BendStandard = 1
+        BendMitre = 2
+        ScreenSquareOrifice = 0
+        ScreenEasedOrifice = 1
+        ScreenWireMesh = 2
+        ScreenSilkThreadMesh = 3
+    End Enum
+
+    ' Vacuum valve types.
+    Private Enum VacValveType
+        VacDual = 0
+        VacBreakerOnly = 1
+        VacGasReleaseOnly = 2
+        Vac3Stage = 3
+    End Enum
+
+    ' Combo kinds kept in a grid cell's data.
+    Private Enum GridComboType
+        gridComboNone = 0
+        gridComboInternal_AnyUnits = 1
+    End Enum
+
+    ' What a variable device curve gives.
+    Private Enum DevType
+        VariableEta = 0
+        VariablePower = 1
+    End Enum
+
+    ' What the loss constants controls of a junction window show.
+    Private Enum JuncConstStatus
+        none = 0
+        gridOnly = 1
+    End Enum
+
+    ' Junction types whose pipe slots may have gaps; this program has none of them.
+    Private Enum JuncType
+        SpecialCV = JunctionTypeEnum.MaxJctType + 1
+        PCVEndL = JunctionTypeEnum.MaxJctType + 2
+    End Enum
+
+    ' Ends of a junction.
+    Private Enum Location
+        Inlet = 1
+        Outlet = 2
+    End Enum
+
+    ' Junction type numbers under the names of the junction lists and property windows.
+    Public Enum JunctionEnum
+        JCTVLV = JunctionTypeEnum.VALVE
+        JCTCV = JunctionTypeEnum.CONTROL_VALVE
+        JCTCHK = JunctionTypeEnum.CHECK_VALVE
+        JCTHEATEXCH = JunctionTypeEnum.HEAT_EXCH
+        JCTPUMP = JunctionTypeEnum.PUMP
+        JctTypePUMP = JunctionTypeEnum.PUMP
+        JCTRV = JunctionTypeEnum.RELIEF_VALVE
+        ReliefValve = JunctionTypeEnum.RELIEF_VALVE
+        JCTTWV = JunctionTypeEnum.THREE_WAY_VALVE
+    End Enum
+
 
  Public Sub LoadValveStatesinCombo(ByRef LocalCombo As AFTComboBox, Optional ByRef ControlValveFlag As Boolean = False)
 	  Dim VS As Integer, VSText As String

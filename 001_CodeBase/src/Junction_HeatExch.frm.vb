@@ -34,7 +34,7 @@ Partial Friend Class HexForm
         End If
 
         'Loss Factor
-        CheckParameterMagnitude(TXT_Loss, "Loss Factor", 0, greaterthanOrequalToValue, 0, lessthanOrequalToValue, error_found, False)
+        CheckParameterMagnitude(TXT_Loss, "Loss Factor", 0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0, magnitudeValueTypeEnum.magnitudeEqualOrLessThan, error_found, False)
 
         'Check Initial Pressure and Temperature
         CheckSpecWinPressure(TXT_InitialPressure, CMB_InitialPressureUnits, "Initial Pressure", error_found, OPT_InitialPressure_Pressure.Checked)
@@ -42,9 +42,9 @@ Partial Friend Class HexForm
 
         'Heat Transfer
         If TXT_Thermal_OverallHeatTransfer.Enabled Then
-            ' These fields use greaterthanValue, so zero is rejected. The loss factor above uses
-            ' greaterthanOrequalToValue and allows zero.
-            CheckParameterMagnitude(TXT_Thermal_OverallHeatTransfer, "Heat Transfer Coefficient", 0, greaterthanValue, 0, lessthanOrequalToValue, error_found, False)
+            ' These fields use magnitudeGreaterThan, so zero is rejected. The loss factor above uses
+            ' magnitudeGreaterThanOrEqualTo and allows zero.
+            CheckParameterMagnitude(TXT_Thermal_OverallHeatTransfer, "Heat Transfer Coefficient", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeEqualOrLessThan, error_found, False)
         End If
         ' Only enabled thermal fields are checked, so values for inputs the selected type does not
         ' use are not validated.
@@ -52,13 +52,13 @@ Partial Friend Class HexForm
             CheckSpecWinTemperature(TXT_Thermal_InletTemperature, CMB_ThermalUnits_InletTemperature, error_found)
         End If
         If TXT_Thermal_SpecificHeat.Enabled Then
-            CheckParameterMagnitude(TXT_Thermal_SpecificHeat, "Specific Heat", 0, greaterthanValue, 0, lessthanOrequalToValue, error_found, False)
+            CheckParameterMagnitude(TXT_Thermal_SpecificHeat, "Specific Heat", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeEqualOrLessThan, error_found, False)
         End If
         If TXT_Thermal_HeatTransferArea.Enabled Then
-            CheckParameterMagnitude(TXT_Thermal_HeatTransferArea, "Surface Area", 0, greaterthanValue, 0, lessthanOrequalToValue, error_found, False)
+            CheckParameterMagnitude(TXT_Thermal_HeatTransferArea, "Surface Area", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeEqualOrLessThan, error_found, False)
         End If
         If TXT_Thermal_FlowRate.Enabled Then
-            CheckParameterMagnitude(TXT_Thermal_FlowRate, "Flow Rate", 0, greaterthanValue, 0, lessthanOrequalToValue, error_found, False)
+            CheckParameterMagnitude(TXT_Thermal_FlowRate, "Flow Rate", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeEqualOrLessThan, error_found, False)
         End If
         ' Controlled outlet temperature is checked only for the two controlled discharge types,
         ' whatever its Enabled state.
@@ -69,11 +69,11 @@ Partial Friend Class HexForm
         End Select
 
 
-        CheckParameterMagnitude(TXT_DesignFactorJct, "Design Factor", 0, greaterthanValue, 0, lessthanOrequalToValue, error_found, False)
-        CheckParameterMagnitude(TXT_DesignFactorHeatTransfer, "Design Factor", 0, greaterthanValue, 0, lessthanOrequalToValue, error_found, False)
+        CheckParameterMagnitude(TXT_DesignFactorJct, "Design Factor", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeEqualOrLessThan, error_found, False)
+        CheckParameterMagnitude(TXT_DesignFactorHeatTransfer, "Design Factor", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeEqualOrLessThan, error_found, False)
 
         If TXT_UserBaseArea.Enabled Then
-            CheckParameterMagnitude(TXT_UserBaseArea, "Base Area/Diameter", 0, greaterthanValue, 0, lessthanOrequalToValue, error_found, False)
+            CheckParameterMagnitude(TXT_UserBaseArea, "Base Area/Diameter", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeEqualOrLessThan, error_found, False)
         End If
 
         TempRawDataOverwrite = 0

@@ -1,5 +1,5 @@
-Partial Class MDIMenusTools
-    Inherits System.Windows.Forms.UserControl
+Partial Class MDI_Form
+    Inherits System.Windows.Forms.Form
 
     Friend WithEvents TB_ARRANGE_ALIGN_JUNCTIONS_Bottom As C1.Win.C1Command.C1CommandMenu
     Friend WithEvents ts_Arrange_Align_Pipes As C1.Win.C1Command.C1ContextMenu

@@ -1,5 +1,5 @@
-Partial Class MDIMenusTools
-    Inherits System.Windows.Forms.UserControl
+Partial Class MDI_Form
+    Inherits System.Windows.Forms.Form
 
     Friend WithEvents ts_sm_Edit_Groups As C1.Win.C1Command.C1ContextMenu
     Friend WithEvents tb_Edit_GroupSelectlink As C1.Win.C1Command.C1CommandLink

@@ -1,5 +1,5 @@
-Partial Public Class MDIMenusTools
-    Inherits System.Windows.Forms.UserControl
+Partial Public Class MDI_Form
+    Inherits System.Windows.Forms.Form
 
     Friend WithEvents tb_File_save As C1.Win.C1Command.C1CommandMenu
     Friend WithEvents tb_File_saveaslink As C1.Win.C1Command.C1CommandLink

@@ -1,5 +1,5 @@
-Partial Class MDIMenusTools
-    Inherits System.Windows.Forms.UserControl
+Partial Class MDI_Form
+    Inherits System.Windows.Forms.Form
 
     Friend WithEvents tb_Edit_SelectSpecial As C1.Win.C1Command.C1CommandMenu
     Friend WithEvents tb_Edit_SelectFlowPathlink As C1.Win.C1Command.C1CommandLink

@@ -1,5 +1,5 @@
-Partial Public Class MDIMenusTools
-    Inherits System.Windows.Forms.UserControl
+Partial Public Class MDI_Form
+    Inherits System.Windows.Forms.Form
 
     Friend WithEvents TB_ZOOM100 As C1.Win.C1Command.C1Command
     Friend WithEvents TB_OPENSPEClink As C1.Win.C1Command.C1CommandLink

@@ -1,5 +1,5 @@
-Partial Class MDIMenusTools
-    Inherits System.Windows.Forms.UserControl
+Partial Class MDI_Form
+    Inherits System.Windows.Forms.Form
 
     Friend WithEvents TB_VR_FONTS As C1.Win.C1Command.C1Command
     Friend WithEvents TB_VR_FONT_INClink As C1.Win.C1Command.C1CommandLink

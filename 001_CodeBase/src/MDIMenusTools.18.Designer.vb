@@ -1,5 +1,5 @@
-Partial Class MDIMenusTools
-    Inherits System.Windows.Forms.UserControl
+Partial Class MDI_Form
+    Inherits System.Windows.Forms.Form
 
     Friend WithEvents TB_ARRANGE_SEGMENTPIPE_ADDlink As C1.Win.C1Command.C1CommandLink
     Friend WithEvents TB_ARRANGE_SEGMENTPIPE_ADD_ONE As C1.Win.C1Command.C1Command

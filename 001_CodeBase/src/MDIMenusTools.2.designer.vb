@@ -1,5 +1,5 @@
-Partial Public Class MDIMenusTools
-    Inherits System.Windows.Forms.UserControl
+Partial Public Class MDI_Form
+    Inherits System.Windows.Forms.Form
 
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponentPart2()

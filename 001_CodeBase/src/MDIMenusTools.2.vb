@@ -1,6 +1,6 @@
 #Region "MDIMenusTools Class"
-Partial Public Class MDIMenusTools
-Inherits System.Windows.Forms.UserControl
+Partial Public Class MDI_Form
+Inherits System.Windows.Forms.Form
     <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponentPart5()
         '
         'tb_Help_UserGuides_Quick_Start_English

@@ -9,14 +9,14 @@ Imports System.Reflection
 
 #End Region
 
-Partial Public Class MDIMenusTools
+Partial Public Class MDI_Form
 
-    Inherits System.Windows.Forms.UserControl
+    Inherits System.Windows.Forms.Form
 #Region "Windows Form Designer generated code "
 
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponentPart7()
-        Dim resources As New System.ComponentModel.ComponentResourceManager(GetType(MDIMenusTools))
+        Dim resources As New System.ComponentModel.ComponentResourceManager(GetType(MDI_Form))
         '
         'ts_Edit
         '

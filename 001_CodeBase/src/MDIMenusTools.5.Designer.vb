@@ -1,12 +1,12 @@
-Partial Public Class MDIMenusTools
-    Inherits System.Windows.Forms.UserControl
+Partial Public Class MDI_Form
+    Inherits System.Windows.Forms.Form
 
 
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponentPart6()
 
         Dim resources As System.ComponentModel.ComponentResourceManager
-        resources = New System.ComponentModel.ComponentResourceManager(GetType(MDIMenusTools))
+        resources = New System.ComponentModel.ComponentResourceManager(GetType(MDI_Form))
         'ts_Help
         '
         Me.ts_Help.CommandLinks.AddRange(New C1.Win.C1Command.C1CommandLink() {Me.tb_Help_Contentslink, Me.tb_Help_UserGuides_Quick_Startlink, Me.tb_Help_QuickStartVideoLink, Me.tb_Help_OptAssistantlink, Me.tb_Help_WaterhammerAssistantLink, Me.tb_Help_Keyboardlink, Me.tb_Help_Overviewlink, Me.tb_Help_HowtoOrderlink, Me.tb_Help_ChangeDemoOptionlink, Me.tb_Help_ShowWalkThrulink, Me.tb_Help_VideoTutorialsLink, Me.C1CommandLink16, Me.C1CommandLink17, Me.tb_Help_WebHomelink, Me.tb_Help_WebSupportlink, Me.tb_Help_Buglink, Me.tb_Help_WebLatest_Releaselink, Me.tb_Help_ContactInformationlink, Me.tb_help_webSubscriptionsLink, Me.tb_Help_Aboutlink})

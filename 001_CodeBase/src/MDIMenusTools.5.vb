@@ -4,8 +4,8 @@ Option Strict On
 Imports RENVEVIADock
 Imports System.ComponentModel
 
-Partial Public Class MDIMenusTools
-    Inherits System.Windows.Forms.UserControl
+Partial Public Class MDI_Form
+    Inherits System.Windows.Forms.Form
 
 #Disable Warning BC40003 ' Type or member 'C1CommandLink' is obsolete: 'See help topic 'Moving from C1Command.Net 1 to 2' for more details'.
 #Enable Warning BC40003 ' Type or member 'C1CommandLink' is obsolete: 'See help topic 'Moving from C1Command.Net 1 to 2' for more details'.
@@ -23,7 +23,7 @@ Partial Public Class MDIMenusTools
     Friend Property MDIBackColorLight As System.Drawing.Color
     Friend Property MDIShowTitles As Boolean
     Friend Property MDIStatusBarStyle As C1.Win.C1Ribbon.VisualStyle
-    Friend Property WorkspaceToolBarStyle As RENVEVIAToolstripVisualStyle
+    Friend Property WorkspaceToolBarStyle As AFTToolstripVisualStyle
     Friend Property GridStyle As C1.Win.C1FlexGrid.VisualStyle
     Friend Property ScenarioPanelDock As RENVEVIADock.Docking.DockState
 

@@ -1,5 +1,5 @@
-Partial Public Class MDIMenusTools
-    Inherits System.Windows.Forms.UserControl
+Partial Public Class MDI_Form
+    Inherits System.Windows.Forms.Form
 
     'NOTE: The following procedure is required by the Windows Form Designer
     'It can be modified using the Windows Form Designer.  
@@ -836,14 +836,14 @@ Partial Public Class MDIMenusTools
         Me.tb_Developerlink.Command = Me.ts_Developer
         Me.tb_Developerlink.SortOrder = 10
         '
-        'MDIMenusTools
+        'MDI_Form
         '
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         Me.Controls.Add(Me.C1D)
         Me.Controls.Add(Me.ts_Main)
         Me.Controls.Add(Me.cmbSearch)
         Me.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!)
-        Me.Name = "MDIMenusTools"
+        Me.Name = "MDI_Form"
         Me.Size = New System.Drawing.Size(958, 251)
         CType(Me.C1D, System.ComponentModel.ISupportInitialize).EndInit()
         Me.C1D.ResumeLayout(False)

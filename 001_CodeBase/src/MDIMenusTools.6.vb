@@ -54,8 +54,8 @@ Imports libmechequipGUI
 Imports libmechequip
 Imports libSelectedEquip
 
-Partial Public Class MDIMenusTools
-    Inherits System.Windows.Forms.UserControl
+Partial Public Class MDI_Form
+    Inherits System.Windows.Forms.Form
 
 #Region " VISUAL STYLE"
 

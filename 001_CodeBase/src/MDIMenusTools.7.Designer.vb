@@ -1,5 +1,5 @@
-Partial Class MDIMenusTools
-    Inherits System.Windows.Forms.UserControl
+Partial Class MDI_Form
+    Inherits System.Windows.Forms.Form
 
     Friend WithEvents C1D As C1.Win.C1Command.C1CommandDock
     Friend WithEvents C1CommandHolder1 As C1.Win.C1Command.C1CommandHolder

@@ -14,8 +14,8 @@ Imports C1.C1Report
 Imports VB = Microsoft.VisualBasic
 Imports Microsoft.Office.Interop
 
-Partial Public Class MDIMenusTools
-    Inherits System.Windows.Forms.UserControl
+Partial Public Class MDI_Form
+    Inherits System.Windows.Forms.Form
 
     Public Sub DoZoom(ByVal direction As Integer, ByVal vw As GoView)
         ' Filled once, on the first call that finds the list empty.

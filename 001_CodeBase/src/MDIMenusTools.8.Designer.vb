@@ -1,5 +1,5 @@
-Partial Class MDIMenusTools
-    Inherits System.Windows.Forms.UserControl
+Partial Class MDI_Form
+    Inherits System.Windows.Forms.Form
 
     Friend WithEvents ts_sm_Arrange_Segments As C1.Win.C1Command.C1ContextMenu
     Friend WithEvents TB_ARRANGE_SEGMENTPIPE_ADD As c1.Win.c1command.C1CommandMenu

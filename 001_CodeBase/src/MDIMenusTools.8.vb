@@ -1,8 +1,8 @@
 Imports System.Web.HttpUtility
 Imports System.Drawing.Printing
 
-Partial Public Class MDIMenusTools
-    Inherits System.Windows.Forms.UserControl
+Partial Public Class MDI_Form
+    Inherits System.Windows.Forms.Form
 
 #Region " Main Menu Click Event and Common Function "
 
@@ -873,10 +873,10 @@ Partial Public Class MDIMenusTools
 
                 'ModelView M1333_1
             Case tb_ExpandAllInput.Name
-                AFTPanelXpand.ExpandOrCollpase(FORMInput.pnlTabs)
+                RENVEVIAPanelXpand.ExpandOrCollpase(FORMInput.pnlTabs)
 
             Case tb_ExpandAllOutput.Name
-                AFTPanelXpand.ExpandOrCollpase(FORMOutput.pnlTabs)
+                RENVEVIAPanelXpand.ExpandOrCollpase(FORMOutput.pnlTabs)
 
             Case tb_tabH.Name
             Case tbTabV.Name

@@ -1,5 +1,5 @@
-Partial Class MDIMenusTools
-    Inherits System.Windows.Forms.UserControl
+Partial Class MDI_Form
+    Inherits System.Windows.Forms.Form
 
     Friend WithEvents tb_Arrange_RotateIconLeft As C1.Win.C1Command.C1CommandMenu
     Friend WithEvents tb_Arrange_RotateSelectionRightlink As C1.Win.C1Command.C1CommandLink

@@ -1,7 +1,7 @@
 Imports C1.Win.C1Command
 
-Partial Public Class MDIMenusTools
-    Inherits System.Windows.Forms.UserControl
+Partial Public Class MDI_Form
+    Inherits System.Windows.Forms.Form
 
 #Region " Global Menu Items "
 

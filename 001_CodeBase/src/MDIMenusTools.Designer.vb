@@ -1,5 +1,5 @@
-Partial Class MDIMenusTools
-    Inherits System.Windows.Forms.UserControl
+Partial Class MDI_Form
+    Inherits System.Windows.Forms.Form
 
     'NOTE: The following procedure is required by the Windows Form Designer
     'It can be modified using the Windows Form Designer.  
@@ -716,5 +716,6 @@ Partial Class MDIMenusTools
         Me.InitializeComponentPart6()
         Me.InitializeComponentPart7()
         Me.InitializeComponentPart8()
+        Me.InitializeComponentPart9()
     End Sub
 End Class

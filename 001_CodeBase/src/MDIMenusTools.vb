@@ -11,8 +11,8 @@ Imports C1.Win.C1Chart
 Imports C1.C1Report
 
 <Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
-Partial Public Class MDIMenusTools
-    Inherits System.Windows.Forms.UserControl
+Partial Public Class MDI_Form
+    Inherits System.Windows.Forms.Form
 
     ''' <summary>
     ''' Field half of the main window's command set: every menu, popup, toolbar and command is a
@@ -248,9 +248,4 @@ Partial Public Class MDIMenusTools
     Private SaveOutputFixedColor As System.Drawing.Color
     Private SaveMDHeaderColor As System.Drawing.Color
     Private SaveMDFixedColor As System.Drawing.Color
-    ''' <summary>
-    ''' WithEvents on a user control, so Handles clauses can bind to its events; assigning a new
-    ''' instance moves those handlers to it, and assigning Nothing detaches them.
-    ''' </summary>
-    Friend WithEvents SearchUC As SearchUserControl
 End Class

@@ -5,6 +5,11 @@ Imports System.Windows.Forms
 
 Public Class MDIControls
 
+    ''' <summary>
+    ''' Side and pinning the panel asks for (the main window's ScenarioPanelDock).
+    ''' </summary>
+    Friend Property ShowHint As RENVEVIADock.Docking.DockState
+
     Private Sub tabTop_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles tabTop.Resize
         resizeme()
     End Sub

@@ -220,7 +220,7 @@ Friend Class ModuleSelectForm
             LBL_GSC.Visible = True
             ' DoEvents lets the "Checking" label paint before the lookup blocks the UI thread.
             Application.DoEvents()
-            Call FindValidModuleProtection(ModuleEnum.ModuleGSC)
+            Call FindValidModuleProtection(ModuleEnum.ModuleGSC, False)
             Call SetModuleInfo(ModuleEnum.ModuleGSC, CHK_GSC, LBL_GSC, GSCTotkenState)
             System.Windows.Forms.Cursor.Current = PrevCursor
         End If
@@ -233,7 +233,7 @@ Friend Class ModuleSelectForm
             LBL_SSL.Text = "** " & LanguageObj.GetLangString(LangGroupEnum.langgroupSTARTUP_CONTROL, "Checking") & " **"
             LBL_SSL.Visible = True
             Application.DoEvents()
-            Call FindValidModuleProtection(ModuleEnum.ModuleSSL)
+            Call FindValidModuleProtection(ModuleEnum.ModuleSSL, False)
             Call SetModuleInfo(ModuleEnum.ModuleSSL, CHK_SSL, LBL_SSL, SSLTotkenState)
             System.Windows.Forms.Cursor.Current = PrevCursor
         End If
@@ -246,7 +246,7 @@ Friend Class ModuleSelectForm
             LBL_XTS.Text = "** " & LanguageObj.GetLangString(LangGroupEnum.langgroupSTARTUP_CONTROL, "Checking") & " **"
             LBL_XTS.Visible = True
             Application.DoEvents()
-            Call FindValidModuleProtection(ModuleEnum.ModuleXTS)
+            Call FindValidModuleProtection(ModuleEnum.ModuleXTS, False)
             Call SetModuleInfo(ModuleEnum.ModuleXTS, CHK_XTS, LBL_XTS, XTSTotkenState)
             System.Windows.Forms.Cursor.Current = PrevCursor
         End If
@@ -259,7 +259,7 @@ Friend Class ModuleSelectForm
             LBL_APS.Text = "** " & LanguageObj.GetLangString(LangGroupEnum.langgroupSTARTUP_CONTROL, "Checking") & " **"
             LBL_APS.Visible = True
             Application.DoEvents()
-            Call FindValidModuleProtection(ModuleEnum.ModuleAPS)
+            Call FindValidModuleProtection(ModuleEnum.ModuleAPS, False)
             Call SetModuleInfo(ModuleEnum.ModuleAPS, CHK_APS, LBL_APS, APSTotkenState)
             System.Windows.Forms.Cursor.Current = PrevCursor
         End If
@@ -272,7 +272,7 @@ Friend Class ModuleSelectForm
             LBL_ANS.Text = "** " & LanguageObj.GetLangString(LangGroupEnum.langgroupSTARTUP_CONTROL, "Checking") & " **"
             LBL_ANS.Visible = True
             Application.DoEvents()
-            Call FindValidModuleProtection(ModuleEnum.ModuleANS)
+            Call FindValidModuleProtection(ModuleEnum.ModuleANS, False)
             Call SetModuleInfo(ModuleEnum.ModuleANS, CHK_ANS, LBL_ANS, ANSTotkenState)
             System.Windows.Forms.Cursor.Current = PrevCursor
         End If
@@ -417,7 +417,7 @@ Friend Class ModuleSelectForm
             LBL_PFA.Text = "** " & LanguageObj.GetLangString(LangGroupEnum.langgroupSTARTUP_CONTROL, "Checking") & " **"
             LBL_PFA.Visible = True
             Application.DoEvents()
-            Call FindValidModuleProtection(ModuleEnum.ModulePFA)
+            Call FindValidModuleProtection(ModuleEnum.ModulePFA, False)
             Call SetModuleInfo(ModuleEnum.ModulePFA, CHK_PFA, LBL_PFA, PFATotkenState)
             System.Windows.Forms.Cursor.Current = PrevCursor
         End If

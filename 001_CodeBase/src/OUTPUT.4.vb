@@ -537,6 +537,418 @@ Partial Module OUTPUT
     End Function
 
     ''' <summary>
+    ''' Fills the combo with the units of pipe result ParamIndex and selects Units when known.
+    ''' </summary>
+    Public Sub LoadPipeComboBox(ByRef Combo As AFTComboBox, ByVal ParamIndex As Integer, ByVal Units As String)
+        LoadOutputUnitsCombo(Combo, COMPDATA.objtypesEnum.objtypePipe, ParamIndex, Units)
+    End Sub
+
+    ''' <summary>
+    ''' Fills the combo with the units of junction result ParamIndex and selects Units when known.
+    ''' </summary>
+    Public Sub LoadJctComboBox(ByRef Combo As AFTComboBox, ByVal ParamIndex As Integer, ByVal Units As String)
+        LoadOutputUnitsCombo(Combo, COMPDATA.objtypesEnum.objtypeJct, ParamIndex, Units)
+    End Sub
+
+    ''' <summary>
+    ''' Rebuilds the display order of the pipe internal (along the pipe) results: every internal
+    ''' parameter that can be shown, in ID order. A parameter already in the order keeps its
+    ''' display units; a new one takes the preferred units of its unit type.
+    ''' </summary>
+    Public Sub SetPipeInternalOutputs()
+        Dim Item As Integer
+        Dim i As Integer
+        Dim Count As Integer
+        Dim Units As String
+        Dim NewOrder(UBound(PipeInternalParams)) As COMPDATA.OutputDisplayStruct
+
+        If EXE_Mode Then On Error Resume Next
+
+        Count = 0
+        For Item = 1 To UBound(PipeInternalParams)
+            With PipeInternalParams(Item)
+                If .DisplayStatus >= 0 Then
+                    If .UsesUnits Then
+                        Units = ParameterData.PreferredUnits(.UnitType)
+                    Else
+                        Units = "None"
+                    End If
+                    For i = 1 To OutputData.NumPipeInternalParamsUsed
+                        If OutputData.DisplayOrderPipeInternal(i).ParamID = Item Then
+                            Units = OutputData.DisplayOrderPipeInternal(i).OutputDisplayUnits
+                            Exit For
+                        End If
+                    Next i
+                    Count = Count + 1
+                    NewOrder(Count).ParamID = Item
+                    NewOrder(Count).OutputDisplayUnits = Units
+                    NewOrder(Count).GridColumn = 0
+                End If
+            End With
+        Next Item
+
+        ReDim Preserve NewOrder(Count)
+        OutputData.DisplayOrderPipeInternal = NewOrder
+        OutputData.NumPipeInternalParamsUsed = Count
+
+    End Sub
+
+    ''' <summary>
+    ''' Marks the parameters of one table from its display order: a parameter that can be shown
+    ''' (DisplayStatus 0 or more) gets its position in the order, or 0 when it is not in it.
+    ''' Parameters with a negative DisplayStatus stay hidden.
+    ''' </summary>
+    Public Sub SetOutputParamDisplayStatus(ByRef OutputParams() As COutputParam, ByVal NumParams As Integer, ByRef DisplayOrder() As COMPDATA.OutputDisplayStruct, ByVal NumParamsUsed As Integer)
+        Dim i As Integer
+        Dim ParamID As Integer
+
+        If EXE_Mode Then On Error Resume Next
+
+        For i = 1 To NumParams
+            If OutputParams(i).DisplayStatus >= 0 Then OutputParams(i).DisplayStatus = 0
+        Next i
+
+        For i = 1 To NumParamsUsed
+            ParamID = DisplayOrder(i).ParamID
+            If ParamID > 0 And ParamID <= NumParams Then
+                If OutputParams(ParamID).DisplayStatus >= 0 Then OutputParams(ParamID).DisplayStatus = i
+            End If
+        Next i
+
+    End Sub
+
+    ''' <summary>
+    ''' Returns the display-order index whose GridColumn is GridCol, or 0 when no entry shows in
+    ''' that column.
+    ''' </summary>
+    Public Function GetDisplayIndexFromColumn(ByVal NumParamsUsed As Integer, ByRef DisplayOrder() As COMPDATA.OutputDisplayStruct, ByVal GridCol As Integer) As Integer
+        Dim i As Integer
+
+        GetDisplayIndexFromColumn = 0
+        For i = 1 To NumParamsUsed
+            If DisplayOrder(i).GridColumn = GridCol Then
+                GetDisplayIndexFromColumn = i
+                Exit For
+            End If
+        Next i
+
+    End Function
+
+    ''' <summary>
+    ''' Finds the display order of an output table and its count for an object type. Returns
+    ''' False for a type that has no display order.
+    ''' </summary>
+    Friend Function GetDisplayOrderForType(ByVal ObjType As COMPDATA.objtypesEnum, ByRef NumParamsUsed As Integer, ByRef DisplayOrder() As COMPDATA.OutputDisplayStruct) As Boolean
+        GetDisplayOrderForType = True
+        With OutputData
+            Select Case ObjType
+                Case COMPDATA.objtypesEnum.objtypePipe
+                    NumParamsUsed = .NumPipeParamsUsed : DisplayOrder = .DisplayOrderPipe
+                Case COMPDATA.objtypesEnum.objtypeJct
+                    NumParamsUsed = .NumJctParamsUsed : DisplayOrder = .DisplayOrderJct
+                Case COMPDATA.objtypesEnum.objtypePipeTransient
+                    NumParamsUsed = .NumPipeTransParamsUsed : DisplayOrder = .DisplayOrderPipeTrans
+                Case COMPDATA.objtypesEnum.objtypeJctTransient
+                    NumParamsUsed = .NumJctTransParamsUsed : DisplayOrder = .DisplayOrderJctTrans
+                Case COMPDATA.objtypesEnum.objtypePumpSummary
+                    NumParamsUsed = .NumPumpSumParamsUsed : DisplayOrder = .DisplayOrderPumpSum
+                Case COMPDATA.objtypesEnum.objtypeValveSummary
+                    NumParamsUsed = .NumValveSumParamsUsed : DisplayOrder = .DisplayOrderValveSum
+                Case COMPDATA.objtypesEnum.objtypeHexSummary
+                    NumParamsUsed = .NumHexSumParamsUsed : DisplayOrder = .DisplayOrderHexSum
+                Case COMPDATA.objtypesEnum.objtypeTankSummary
+                    NumParamsUsed = .NumTankSumParamsUsed : DisplayOrder = .DisplayOrderTankSum
+                Case COMPDATA.objtypesEnum.objtypePumpTransient
+                    NumParamsUsed = .NumPumpTransSumParamsUsed : DisplayOrder = .DisplayOrderPumpTrans
+                Case COMPDATA.objtypesEnum.objtypeValveTransient
+                    NumParamsUsed = .NumValveTransSumParamsUsed : DisplayOrder = .DisplayOrderValveTrans
+                Case COMPDATA.objtypesEnum.objtypeHexTransient
+                    NumParamsUsed = .NumHexTransSumParamsUsed : DisplayOrder = .DisplayOrderHexTrans
+                Case COMPDATA.objtypesEnum.objtypeTankTransient
+                    NumParamsUsed = .NumTankTransSumParamsUsed : DisplayOrder = .DisplayOrderTankTrans
+                Case COMPDATA.objtypesEnum.objtypePipeOptOutput
+                    NumParamsUsed = .NumPipeOptParamsUsed : DisplayOrder = .DisplayOrderPipeOpt
+                Case COMPDATA.objtypesEnum.objtypeCostReport
+                    NumParamsUsed = .NumCostReportParamsUsed : DisplayOrder = .DisplayOrderCostReport
+                Case COMPDATA.objtypesEnum.objtypePipeHTOutput
+                    NumParamsUsed = .NumPipeHTParamsUsed : DisplayOrder = .DisplayOrderPipeHT
+                Case COMPDATA.objtypesEnum.objtypePipeInternal
+                    NumParamsUsed = .NumPipeInternalParamsUsed : DisplayOrder = .DisplayOrderPipeInternal
+                Case COMPDATA.objtypesEnum.objtypeSlurryOutput
+                    NumParamsUsed = .NumSlurryParamsUsed : DisplayOrder = .DisplayOrderSlurry
+                Case COMPDATA.objtypesEnum.objtypeSlurryTransient
+                    NumParamsUsed = .NumSlurryTransParamsUsed : DisplayOrder = .DisplayOrderSlurryTrans
+                Case COMPDATA.objtypesEnum.objtypeForceSet
+                    NumParamsUsed = .NumForceSumParamsUsed : DisplayOrder = .DisplayOrderForceSum
+                Case Else
+                    NumParamsUsed = 0
+                    GetDisplayOrderForType = False
+            End Select
+        End With
+    End Function
+
+    ''' <summary>
+    ''' Returns the position of parameter ParamID in the display order of its table, or 0 when the
+    ''' parameter is not shown.
+    ''' </summary>
+    Public Function GetOutputParameterOrder(ByVal ObjType As COMPDATA.objtypesEnum, ByVal ParamID As Integer) As Integer
+        Dim i As Integer
+        Dim NumParamsUsed As Integer
+        Dim DisplayOrder() As COMPDATA.OutputDisplayStruct = Nothing
+
+        GetOutputParameterOrder = 0
+        If Not GetDisplayOrderForType(ObjType, NumParamsUsed, DisplayOrder) Then Exit Function
+        For i = 1 To NumParamsUsed
+            If DisplayOrder(i).ParamID = ParamID Then
+                GetOutputParameterOrder = i
+                Exit For
+            End If
+        Next i
+
+    End Function
+
+    ''' <summary>
+    ''' The output parameter ParamID of the table for ObjType, or Nothing for a type without a
+    ''' parameter table.
+    ''' </summary>
+    Friend Function GetOutputParameter(ByVal ObjType As COMPDATA.objtypesEnum, ByVal ParamID As Integer) As COutputParam
+        Select Case ObjType
+            Case COMPDATA.objtypesEnum.objtypePipe : Return PipeOutputParams(ParamID)
+            Case COMPDATA.objtypesEnum.objtypeJct : Return JctOutputParams(ParamID)
+            Case COMPDATA.objtypesEnum.objtypePipeTransient : Return PipeTransOutputParams(ParamID)
+            Case COMPDATA.objtypesEnum.objtypeJctTransient : Return JctTransOutputParams(ParamID)
+            Case COMPDATA.objtypesEnum.objtypePumpSummary : Return PumpSumOutputParams(ParamID)
+            Case COMPDATA.objtypesEnum.objtypePumpTransient : Return PumpTransSumOutputParams(ParamID)
+            Case COMPDATA.objtypesEnum.objtypeValveSummary : Return ValveSumOutputParams(ParamID)
+            Case COMPDATA.objtypesEnum.objtypeValveTransient : Return ValveTransSumOutputParams(ParamID)
+            Case COMPDATA.objtypesEnum.objtypeHexSummary : Return HexSumOutputParams(ParamID)
+            Case COMPDATA.objtypesEnum.objtypeHexTransient : Return HexTransSumOutputParams(ParamID)
+            Case COMPDATA.objtypesEnum.objtypeTankSummary : Return TankSumOutputParams(ParamID)
+            Case COMPDATA.objtypesEnum.objtypeTankTransient : Return TankTransSumOutputParams(ParamID)
+            Case COMPDATA.objtypesEnum.objtypePipeOptOutput : Return PipeOptOutputParams(ParamID)
+            Case COMPDATA.objtypesEnum.objtypeCostReport : Return CostReportOutputParams(ParamID)
+            Case COMPDATA.objtypesEnum.objtypePipeHTOutput : Return PipeHTOutputParams(ParamID)
+            Case COMPDATA.objtypesEnum.objtypePipeInternal : Return PipeInternalParams(ParamID)
+            Case COMPDATA.objtypesEnum.objtypeSlurryOutput : Return SlurryOutputParams(ParamID)
+            Case COMPDATA.objtypesEnum.objtypeSlurryTransient : Return SlurryTransOutputParams(ParamID)
+            Case COMPDATA.objtypesEnum.objtypeForceSet : Return ForceSumOutputParams(ParamID)
+            Case Else : Return Nothing
+        End Select
+    End Function
+
+    ''' <summary>
+    ''' The units a parameter is shown in: those of its display order entry when it is shown,
+    ''' else the preferred units of its unit type. "None" for a parameter without units.
+    ''' </summary>
+    Public Function GetOutputUnitsForType(ByVal ObjType As COMPDATA.objtypesEnum, ByVal ParamID As Integer) As String
+        Dim Order As Integer
+        Dim NumParamsUsed As Integer
+        Dim DisplayOrder() As COMPDATA.OutputDisplayStruct = Nothing
+        Dim Param As COutputParam
+
+        Param = GetOutputParameter(ObjType, ParamID)
+        If Param Is Nothing Then Return "None"
+
+        If Not Param.UsesUnits Then Return "None"
+        Order = GetOutputParameterOrder(ObjType, ParamID)
+        If Order > 0 And GetDisplayOrderForType(ObjType, NumParamsUsed, DisplayOrder) Then
+            Return DisplayOrder(Order).OutputDisplayUnits
+        End If
+        Return ParameterData.PreferredUnits(Param.UnitType)
+
+    End Function
+
+    ''' <summary>
+    ''' The transient time step nearest to Time (seconds) among the steps written to the output
+    ''' file, which are the multiples of TransientControl.Frequency from 0 to TotalTimeSteps.
+    ''' With RoundUp the next written step at or after Time is taken instead.
+    ''' </summary>
+    Public Function GetNearestTimeStep(ByVal Time As Single, Optional ByVal RoundUp As Boolean = False) As Integer
+        Dim Steps As Double
+        Dim Frequency As Integer
+        Dim TimeStep As Integer
+
+        With TransientControl
+            Frequency = .Frequency
+            If Frequency < 1 Then Frequency = 1
+            If .TimeStepSeconds <= 0 Then Return 0
+            Steps = (Time - .StartTimeSeconds) / .TimeStepSeconds / Frequency
+            If RoundUp Then
+                TimeStep = CInt(System.Math.Ceiling(Steps - 0.000001)) * Frequency
+            Else
+                TimeStep = CInt(System.Math.Round(Steps)) * Frequency
+            End If
+            If TimeStep < 0 Then TimeStep = 0
+            If TimeStep > .TotalTimeSteps Then TimeStep = (.TotalTimeSteps \ Frequency) * Frequency
+        End With
+        Return TimeStep
+
+    End Function
+
+    ''' <summary>
+    ''' Finds the database that holds the section FieldID (a CDatabaseObject.dbFieldTypes number)
+    ''' for this model. State returns 0 when no database has it, 1 when the first one that has it
+    ''' is connected and 2 when it is inactive; DBNum returns that database's index in DatabaseObj.
+    ''' </summary>
+    Public Sub GetDBDefault(ByVal FieldID As Integer, ByRef State As Integer, ByRef DBNum As Integer)
+        Dim i As Integer
+
+        State = 0
+        DBNum = 0
+        For i = 1 To NumDatabases
+            Select Case DatabaseObj(i).DBField(FieldID)
+                Case CDatabaseObject.dbFieldStatusEnum.dbFieldConnected, CDatabaseObject.dbFieldStatusEnum.dbFieldInactive
+                    State = DatabaseObj(i).DBField(FieldID)
+                    DBNum = i
+                    Exit For
+            End Select
+        Next i
+
+    End Sub
+
+    ''' <summary>
+    ''' The category node name of an output group in the output control tree. Empty for a group
+    ''' with no category.
+    ''' </summary>
+    Public Function GetOutputGroupName(ByVal OutputGroup As Integer) As String
+        Select Case OutputGroup
+            Case enumOutputGroup.cat_pressure : Return "Pressure"
+            Case enumOutputGroup.cat_flow : Return "Flow"
+            Case enumOutputGroup.cat_temperature : Return "Temperature"
+            Case enumOutputGroup.cat_Enthalpy_Intensive : Return "Enthalpy"
+            Case enumOutputGroup.cat_density : Return "Density"
+            Case enumOutputGroup.cat_heat_transfer : Return "Heat Transfer"
+            Case enumOutputGroup.cat_fluid_properties : Return "Fluid Properties"
+            Case enumOutputGroup.cat_concentration : Return "Fluid and Concentration"
+            Case enumOutputGroup.cat_input : Return "Input Data"
+            Case enumOutputGroup.cat_costs : Return "Cost and Sizing"
+            Case enumOutputGroup.cat_totals : Return "Totals"
+            Case enumOutputGroup.cat_Miscellaneous : Return "Miscellaneous"
+            Case Else : Return ""
+        End Select
+    End Function
+
+    ''' <summary>
+    ''' True when some parameter of the pipe or junction table that can be shown belongs to
+    ''' OutputGroup.
+    ''' </summary>
+    Public Function IsOutputGroupUsed(ByVal OutputGroup As Integer, ByVal ObjType As COMPDATA.objtypesEnum) As Boolean
+        Dim i As Integer
+        Dim Params() As COutputParam
+
+        Select Case ObjType
+            Case COMPDATA.objtypesEnum.objtypePipe : Params = PipeOutputParams
+            Case COMPDATA.objtypesEnum.objtypeJct : Params = JctOutputParams
+            Case Else : Return False
+        End Select
+
+        For i = 1 To UBound(Params)
+            If Params(i) IsNot Nothing Then
+                If Params(i).DisplayStatus >= 0 And Params(i).OutputGroup = OutputGroup Then Return True
+            End If
+        Next i
+        Return False
+
+    End Function
+
+    ''' <summary>
+    ''' The highest parameter ID of each output parameter table, as SetUpOutputParamObjects sizes
+    ''' them.
+    ''' </summary>
+    Public Enum OutputParamID As Integer
+        eLastPipeOutputParam = 167
+        eLastJctOutputParam = 66
+        eLastPumpSumOutputParam = 46
+        eLastValveSumOutputParam = 24
+        eLastHexSumOutputParam = 22
+        eLastTankSumOutputParam = 14
+        eLastPipeOptOutputParam = 16
+    End Enum
+
+    ''' <summary>
+    ''' The numbered time formats of OutputData.TimeFormatIndex (see UpdateTimeIndex and
+    ''' GetNumberFormatTextFromIndex); 0 means TimeFormat holds a unit name.
+    ''' </summary>
+    Public Enum TimeFormatIndexes As Integer
+        HourTime = 1
+        DayTime = 2
+        MonthDayTime = 3
+    End Enum
+
+    ''' <summary>
+    ''' Unit family of a result parameter: the values are the UnitFamily indexes set up in
+    ''' SetUpUnitArray.
+    ''' </summary>
+    Public Enum enumUnitType As Integer
+        utLength = 0
+        utArea_Flow = 1
+        utVolume = 2
+        utVelocity = 3
+        utVolFlow = 4
+        utMassFlow = 5
+        utPressure = 6
+        utPressure_Gage = 6
+        utTemperature = 7
+        utDensity = 8
+        utPower = 9
+        utDiam_Hyd = 10
+        utPressure_Drop = 11
+        utPressure_Gradient = 13
+        utHeat_Flux = 14
+        utConductivity = 15
+        utHeat_Capacity = 16
+        utConvection_Coefficient = 17
+        utViscosity = 19
+        utCost = 20
+        utHeat_Specific = 21
+        utGeneral_NonDimensional = 22
+        utTime = 24
+        utHeat_Rate = 25
+        utTemperature_Drop = 26
+        utMass = 28
+        utEnergy = 29
+        utHead_Gradient = 30
+        utVolumeSpecific = 34
+        utAngle = 37
+        utEnergy_Specific = 38
+    End Enum
+
+    ''' <summary>
+    ''' Category of a pipe or junction result in the output control tree (1 to 12; 0 has none).
+    ''' </summary>
+    Public Enum enumOutputGroup As Integer
+        cat_pressure = 1
+        cat_flow = 2
+        cat_temperature = 3
+        cat_Enthalpy_Intensive = 4
+        cat_density = 5
+        cat_heat_transfer = 6
+        cat_fluid_properties = 7
+        cat_concentration = 8
+        cat_input = 9
+        cat_costs = 10
+        cat_totals = 11
+        cat_Miscellaneous = 12
+    End Enum
+
+    ''' <summary>
+    ''' The output table a parameter belongs to, as COMPDATA.objtypesEnum numbers it.
+    ''' </summary>
+    Public Enum enumObjectType As Integer
+        otJunction = COMPDATA.objtypesEnum.objtypeJct
+        otPipe = COMPDATA.objtypesEnum.objtypePipe
+        otInternal = COMPDATA.objtypesEnum.objtypePipeInternal
+        otOptimization_Pipe = COMPDATA.objtypesEnum.objtypePipeOptOutput
+        otCompressorFan = COMPDATA.objtypesEnum.objtypePumpSummary
+        otHeatExchanger = COMPDATA.objtypesEnum.objtypeHexSummary
+        otValve = COMPDATA.objtypesEnum.objtypeValveSummary
+        otCostReport = COMPDATA.objtypesEnum.objtypeCostReport
+        otPipeHeatTransfer = COMPDATA.objtypesEnum.objtypePipeHTOutput
+        otTank = COMPDATA.objtypesEnum.objtypeTankSummary
+        otSlurry = COMPDATA.objtypesEnum.objtypeSlurryOutput
+    End Enum
+
+    ''' <summary>
     ''' StaticArea (-1) sits below Never, so it is outside the 0-and-up levels.
     ''' </summary>
     Public Enum archivelevelEnum As Integer

@@ -60,7 +60,7 @@ Friend Class OptionsDispVisual
         End With
 
         With CMB_ToolboxStyle
-            .BindEnum(GetType(RENVEVIAToolstripVisualStyle))
+            .BindEnum(GetType(AFTToolstripVisualStyle))
             .SelectedIndex = .AFTListGetIndex(FORMMenus.WorkspaceToolBarStyle)
         End With
 
@@ -232,7 +232,7 @@ Friend Class OptionsDispVisual
 
     Private Sub CMB_ToolboxStyle_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CMB_ToolboxStyle.SelectedIndexChanged
         If LoadFlag = False Then
-            FORMMenus.WorkspaceToolBarStyle = CType(CMB_ToolboxStyle.AFTListSelectedValue, RENVEVIAToolstripVisualStyle)
+            FORMMenus.WorkspaceToolBarStyle = CType(CMB_ToolboxStyle.AFTListSelectedValue, AFTToolstripVisualStyle)
             ' The workspace toolstrip is restyled even when live preview is off. Only SetStyles
             ' depends on the checkbox.
             FORMWorkspace.SetToolstripStyle()

@@ -24,7 +24,7 @@ Partial Friend Class OutputForm
     Friend WithEvents RenveviaLabelPoweredBy1 As CodeBase.AFTLabelPoweredBy
 #Region "    Problem Directories  Property Procedures "
 
-    Public Property PrintFormat As PrintFormatProps
+    Public Property PrintFormat As New PrintFormatProps(Me)
 
 #End Region
 

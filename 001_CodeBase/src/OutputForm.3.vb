@@ -231,7 +231,7 @@ Partial Friend Class OutputForm
 		With SummaryGrid
 			' A negative index means the press was not over a cell, so nothing is done.
 			If ((.MouseDownRow < 0) Or (.MouseDownCol < 0)) Then Exit Sub
-			' The slurry summary grid has ShowResultsDiagCol extra leading columns, so its grid
+			' The pump summary grid has ShowResultsDiagCol extra leading columns, so its grid
 			' columns are shifted by this count before lookup. For example, with Column = 1, grid
 			' column 3 maps to display column 2.
 			Column = OutputData.ShowResultsDiagCol
@@ -291,7 +291,7 @@ Partial Friend Class OutputForm
 				' none of the cases, and the handler then exits below.
 				ParamID = -1
 				Select Case .SummaryGridIndex
-					Case summarygridEnum.SlurrySummaryGrid
+					Case summarygridEnum.summarygridPump
 						' With one extra column, grid column 1 is the diagram column itself and
 						' has no output parameter to change units for.
 						If GridCol = 1 And Column = 1 Then
@@ -301,31 +301,31 @@ Partial Friend Class OutputForm
 							ParamID = OutputData.DisplayOrderPumpSum(DisplayIndex).ParamID
 						End If
 						UsesUnits = PumpSumOutputParams(ParamID).UsesUnits
-					Case summarygridEnum.ValveSummaryGrid
+					Case summarygridEnum.summarygridValve
 						DisplayIndex = GetDisplayIndexFromColumn(OutputData.NumValveSumParamsUsed, OutputData.DisplayOrderValveSum, GridCol)
 						ParamID = OutputData.DisplayOrderValveSum(DisplayIndex).ParamID
 						UsesUnits = ValveSumOutputParams(ParamID).UsesUnits
-					Case summarygridEnum.HexSummaryGrid
+					Case summarygridEnum.summarygridHex
 						DisplayIndex = GetDisplayIndexFromColumn(OutputData.NumHexSumParamsUsed, OutputData.DisplayOrderHexSum, GridCol)
 						ParamID = OutputData.DisplayOrderHexSum(DisplayIndex).ParamID
 						UsesUnits = HexSumOutputParams(ParamID).UsesUnits
-					Case summarygridEnum.TankSummaryGrid
+					Case summarygridEnum.summarygridTank
 						DisplayIndex = GetDisplayIndexFromColumn(OutputData.NumTankSumParamsUsed, OutputData.DisplayOrderTankSum, GridCol)
 						ParamID = OutputData.DisplayOrderTankSum(DisplayIndex).ParamID
 						UsesUnits = TankSumOutputParams(ParamID).UsesUnits
-					Case summarygridEnum.PumpTransGrid
+					Case summarygridEnum.summarygridPumpTrans
 						DisplayIndex = GetDisplayIndexFromColumn(OutputData.NumPumpTransSumParamsUsed, OutputData.DisplayOrderPumpTrans, GridCol)
 						ParamID = OutputData.DisplayOrderPumpTrans(DisplayIndex).ParamID
 						UsesUnits = PumpTransSumOutputParams(ParamID).UsesUnits
-					Case summarygridEnum.ValveTransGrid
+					Case summarygridEnum.summarygridValveTrans
 						DisplayIndex = GetDisplayIndexFromColumn(OutputData.NumValveTransSumParamsUsed, OutputData.DisplayOrderValveTrans, GridCol)
 						ParamID = OutputData.DisplayOrderValveTrans(DisplayIndex).ParamID
 						UsesUnits = ValveTransSumOutputParams(ParamID).UsesUnits
-					Case summarygridEnum.HexTransGrid
+					Case summarygridEnum.summarygridHexTrans
 						DisplayIndex = GetDisplayIndexFromColumn(OutputData.NumHexTransSumParamsUsed, OutputData.DisplayOrderHexTrans, GridCol)
 						ParamID = OutputData.DisplayOrderHexTrans(DisplayIndex).ParamID
 						UsesUnits = HexTransSumOutputParams(ParamID).UsesUnits
-					Case summarygridEnum.TankTransGrid
+					Case summarygridEnum.summarygridTankTrans
 						DisplayIndex = GetDisplayIndexFromColumn(OutputData.NumTankTransSumParamsUsed, OutputData.DisplayOrderTankTrans, GridCol)
 						ParamID = OutputData.DisplayOrderTankTrans(DisplayIndex).ParamID
 						UsesUnits = TankTransSumOutputParams(ParamID).UsesUnits
@@ -395,28 +395,28 @@ Partial Friend Class OutputForm
 			
 			If e.Button = System.Windows.Forms.MouseButtons.Right Then
 				' Both diagram items are reset on every right-click, so a choice left over from
-				' another grid does not carry over. Only the slurry summary turns the pump item
+				' another grid does not carry over. Only the pump summary turns the pump item
 				' back on.
 				mPumpResultsDiagram.Visible = False
 				mPipeHxResultsDiagram.Visible = False
 				Select Case .SummaryGridIndex
-					Case summarygridEnum.SlurrySummaryGrid
+					Case summarygridEnum.summarygridPump
 						CurrentObjtype = COMPDATA.objtypesEnum.objtypePumpSummary
 						mPumpResultsDiagram.Visible = True
 						ShowDiagram = True
-					Case summarygridEnum.ValveSummaryGrid
+					Case summarygridEnum.summarygridValve
 						CurrentObjtype = COMPDATA.objtypesEnum.objtypeValveSummary
-					Case summarygridEnum.HexSummaryGrid
+					Case summarygridEnum.summarygridHex
 						CurrentObjtype = COMPDATA.objtypesEnum.objtypeHexSummary
-					Case summarygridEnum.TankSummaryGrid
+					Case summarygridEnum.summarygridTank
 						CurrentObjtype = COMPDATA.objtypesEnum.objtypeTankSummary
-					Case summarygridEnum.PumpTransGrid
+					Case summarygridEnum.summarygridPumpTrans
 						CurrentObjtype = COMPDATA.objtypesEnum.objtypePumpTransient
-					Case summarygridEnum.ValveTransGrid
+					Case summarygridEnum.summarygridValveTrans
 						CurrentObjtype = COMPDATA.objtypesEnum.objtypeValveTransient
-					Case summarygridEnum.HexTransGrid
+					Case summarygridEnum.summarygridHexTrans
 						CurrentObjtype = COMPDATA.objtypesEnum.objtypeHexTransient
-					Case summarygridEnum.TankTransGrid
+					Case summarygridEnum.summarygridTankTrans
 						CurrentObjtype = COMPDATA.objtypesEnum.objtypeTankTransient
 					' An unrecognised grid index gives no object type, so no menu is built.
 					Case Else
@@ -441,7 +441,7 @@ Partial Friend Class OutputForm
 						ColNum = FORMOutput.QuickGrid.MouseDownCol
 						' The same column shift as in the double-click handler is applied so the
 						' parameter lookup matches the display order.
-						If .SummaryGridIndex = summarygridEnum.SlurrySummaryGrid Then
+						If .SummaryGridIndex = summarygridEnum.summarygridPump Then
 							MatchRNum = FORMOutput.GetOutputParameterIndex(CurrentObjtype, ColNum - Column)
 						Else
 							MatchRNum = FORMOutput.GetOutputParameterIndex(CurrentObjtype, ColNum)
@@ -452,21 +452,21 @@ Partial Friend Class OutputForm
 						' Steady summaries are judged by UsesUnits, while transient ones are
 						' judged by TextOnlyOutput. Either test can hide the unit change item.
 						Select Case .SummaryGridIndex
-							Case summarygridEnum.SlurrySummaryGrid
+							Case summarygridEnum.summarygridPump
 								If PumpSumOutputParams(MatchRNum).UsesUnits = False Then UnitsOK = False
-							Case summarygridEnum.PumpTransGrid
+							Case summarygridEnum.summarygridPumpTrans
 								If PumpTransSumOutputParams(MatchRNum).TextOnlyOutput = True Then UnitsOK = False
-							Case summarygridEnum.ValveSummaryGrid
+							Case summarygridEnum.summarygridValve
 								If ValveSumOutputParams(MatchRNum).UsesUnits = False Then UnitsOK = False
-							Case summarygridEnum.ValveTransGrid
+							Case summarygridEnum.summarygridValveTrans
 								If ValveTransSumOutputParams(MatchRNum).TextOnlyOutput = True Then UnitsOK = False
-							Case summarygridEnum.HexSummaryGrid
+							Case summarygridEnum.summarygridHex
 								If HexSumOutputParams(MatchRNum).UsesUnits = False Then UnitsOK = False
-							Case summarygridEnum.HexTransGrid
+							Case summarygridEnum.summarygridHexTrans
 								If HexTransSumOutputParams(MatchRNum).TextOnlyOutput = True Then UnitsOK = False
-							Case summarygridEnum.TankSummaryGrid
+							Case summarygridEnum.summarygridTank
 								If TankSumOutputParams(MatchRNum).UsesUnits = False Then UnitsOK = False
-							Case summarygridEnum.TankTransGrid
+							Case summarygridEnum.summarygridTankTrans
 								If TankTransSumOutputParams(MatchRNum).TextOnlyOutput = True Then UnitsOK = False
 						End Select
 						
@@ -479,16 +479,16 @@ Partial Friend Class OutputForm
 						' Only transient grids offer the quick graph. ResultsDiagAtZero then keeps
 						' the menu shown even when units cannot change.
 						Select Case .SummaryGridIndex
-							Case summarygridEnum.SlurrySummaryGrid, summarygridEnum.ValveSummaryGrid, summarygridEnum.HexSummaryGrid, summarygridEnum.TankSummaryGrid
+							Case summarygridEnum.summarygridPump, summarygridEnum.summarygridValve, summarygridEnum.summarygridHex, summarygridEnum.summarygridTank
 								mQuickGraph.Visible = False
 								ResultsDiagAtZero = False
-							Case summarygridEnum.PumpTransGrid, summarygridEnum.HexTransGrid, summarygridEnum.TankTransGrid, summarygridEnum.ValveTransGrid
+							Case summarygridEnum.summarygridPumpTrans, summarygridEnum.summarygridHexTrans, summarygridEnum.summarygridTankTrans, summarygridEnum.summarygridValveTrans
 								mQuickGraph.Visible = True
 								ResultsDiagAtZero = True
 						End Select
 						
 						' The menu appears if any item in it is usable: unit change when units
-						' apply, quick graph on transient grids, or the pump diagram on the slurry
+						' apply, quick graph on transient grids, or the pump diagram on the pump
 						' summary.
 						If UnitsOK = False And ResultsDiagAtZero = False And ShowDiagram = False Then Exit Sub
 						
@@ -527,7 +527,7 @@ Partial Friend Class OutputForm
 	Private Sub GRD_PipeSlurry_AfterDragColumn(ByVal eventSender As System.Object, ByVal EventArgs As C1.Win.C1FlexGrid.DragRowColEventArgs) Handles GRD_PipeSlurry.AfterDragColumn
 		Dim Col As Integer = EventArgs.Col
 		Dim Position As Integer = EventArgs.Position
-		Dim CurrentGrid As AFTGrid = eventSender
+		Dim CurrentGrid As RENVEVIAGrid = eventSender
 		Dim NumParams As Integer = OutputData.NumSlurryParamsUsed
 		Dim DisplayOrder(NumParams) As COMPDATA.OutputDisplayStruct
 		' Arrays are reference types, so this assignment makes DisplayOrder point at
@@ -642,7 +642,7 @@ Partial Friend Class OutputForm
 	Private Sub GRD_PipeSlurryTransient_AfterDragColumn(ByVal eventSender As System.Object, ByVal eventArgs As C1.Win.C1FlexGrid.DragRowColEventArgs) Handles GRD_PipeSlurryTransient.AfterDragColumn
 		Dim Col As Integer = eventArgs.Col
 		Dim Position As Integer = eventArgs.Position
-		Dim CurrentGrid As AFTGrid = eventSender
+		Dim CurrentGrid As RENVEVIAGrid = eventSender
 		Dim NumParams As Integer = OutputData.NumSlurryTransParamsUsed
 		Dim DisplayOrder(NumParams) As COMPDATA.OutputDisplayStruct
 		' Same as the steady slurry grid: DisplayOrder now refers to

@@ -161,7 +161,7 @@ Partial Friend Class OutputForm
 			' Errors during resize are ignored so that resizing the window cannot raise an
 			' exception.
 			FORMMenus.tsb_Output.Width = Me.Width
-			AFTPanelXpand.ExpandAllPanels(pnlTabs, False)
+			RENVEVIAPanelXpand.ExpandAllPanels(pnlTabs, False)
 		Catch ex As Exception
 		End Try
 	End Sub
@@ -169,7 +169,7 @@ Partial Friend Class OutputForm
 	Private Sub GRD_JunctionTransient_AfterDragColumn(ByVal eventSender As System.Object, ByVal eventArgs As C1.Win.C1FlexGrid.DragRowColEventArgs) Handles GRD_JunctionTransient.AfterDragColumn
 		Dim OldCol As Integer = eventArgs.Col
 		Dim NewCol As Integer = eventArgs.Position
-		Dim grid As AFTGrid = eventSender
+		Dim grid As RENVEVIAGrid = eventSender
 		Dim LocalNumParams As Integer
 		Dim LocalDisplayOrderStruct() As COMPDATA.OutputDisplayStruct
 
@@ -184,7 +184,7 @@ Partial Friend Class OutputForm
 	Private Sub JunctionOutputGrid_AfterDragColumn(ByVal eventSender As System.Object, ByVal eventArgs As C1.Win.C1FlexGrid.DragRowColEventArgs)
 		Dim OldCol As Integer = eventArgs.Col
 		Dim NewCol As Integer = eventArgs.Position
-		Dim grid As AFTGrid = eventSender
+		Dim grid As RENVEVIAGrid = eventSender
 		Dim LocalNumParams As Integer
 		Dim LocalDisplayOrderStruct() As COMPDATA.OutputDisplayStruct
 		Dim GridJctIndex As Integer
@@ -225,8 +225,8 @@ Partial Friend Class OutputForm
 
 	End Sub
 	Private Sub SummaryGrid_BeforeDragColumn(ByVal eventSender As System.Object, ByVal e As C1.Win.C1FlexGrid.DragRowColEventArgs)
-		Dim grid As AFTGrid = eventSender
-		If grid.Tag = FORMOutput.GridTagSummary(GridSummaryConstants.pumpsum) Then
+		Dim grid As RENVEVIAGrid = eventSender
+		If grid.Tag = FORMOutput.GridTagSummary(summarygridEnum.summarygridPump) Then
 			' Column 1 of the pump summary is the results diagram column when it is shown, so
 			' dragging it is refused.
 			If e.Col = 1 And COMPDATA.OutputData.ShowResultsDiagCol = 1 Then
@@ -237,12 +237,12 @@ Partial Friend Class OutputForm
 	Private Sub SummaryGrid_AfterDragColumn(ByVal eventSender As System.Object, ByVal eventArgs As C1.Win.C1FlexGrid.DragRowColEventArgs)
 		Dim OldCol As Integer = eventArgs.Col
 		Dim NewCol As Integer = eventArgs.Position
-		Dim grid As AFTGrid = eventSender
+		Dim grid As RENVEVIAGrid = eventSender
 		Dim LocalNumParams As Integer
 		Dim LocalDisplayOrderStruct() As COMPDATA.OutputDisplayStruct
 		Dim IsResultDiagShown As Boolean = False
 
-		If grid.Tag = FORMOutput.GridTagSummary(GridSummaryConstants.pumpsum) Then
+		If grid.Tag = FORMOutput.GridTagSummary(summarygridEnum.summarygridPump) Then
 			LocalNumParams = COMPDATA.OutputData.NumPumpSumParamsUsed
 			ReDim LocalDisplayOrderStruct(LocalNumParams)
 			LocalDisplayOrderStruct = COMPDATA.OutputData.DisplayOrderPumpSum
@@ -255,31 +255,31 @@ Partial Friend Class OutputForm
 					NewCol = 2
 				End If
 			End If
-		ElseIf grid.Tag = FORMOutput.GridTagSummary(GridSummaryConstants.valvesum) Then
+		ElseIf grid.Tag = FORMOutput.GridTagSummary(summarygridEnum.summarygridValve) Then
 			LocalNumParams = COMPDATA.OutputData.NumValveSumParamsUsed
 			ReDim LocalDisplayOrderStruct(LocalNumParams)
 			LocalDisplayOrderStruct = COMPDATA.OutputData.DisplayOrderValveSum
-		ElseIf grid.Tag = FORMOutput.GridTagSummary(GridSummaryConstants.heatsum) Then
+		ElseIf grid.Tag = FORMOutput.GridTagSummary(summarygridEnum.summarygridHex) Then
 			LocalNumParams = COMPDATA.OutputData.NumHexSumParamsUsed
 			ReDim LocalDisplayOrderStruct(LocalNumParams)
 			LocalDisplayOrderStruct = COMPDATA.OutputData.DisplayOrderHexSum
-		ElseIf grid.Tag = FORMOutput.GridTagSummary(GridSummaryConstants.tanksum) Then
+		ElseIf grid.Tag = FORMOutput.GridTagSummary(summarygridEnum.summarygridTank) Then
 			LocalNumParams = COMPDATA.OutputData.NumTankSumParamsUsed
 			ReDim LocalDisplayOrderStruct(LocalNumParams)
 			LocalDisplayOrderStruct = COMPDATA.OutputData.DisplayOrderTankSum
-		ElseIf grid.Tag = FORMOutput.GridTagSummary(GridSummaryConstants.pumptrans) Then
+		ElseIf grid.Tag = FORMOutput.GridTagSummary(summarygridEnum.summarygridPumpTrans) Then
 			LocalNumParams = COMPDATA.OutputData.NumPumpTransSumParamsUsed
 			ReDim LocalDisplayOrderStruct(LocalNumParams)
 			LocalDisplayOrderStruct = COMPDATA.OutputData.DisplayOrderPumpTrans
-		ElseIf grid.Tag = FORMOutput.GridTagSummary(GridSummaryConstants.valvetrans) Then
+		ElseIf grid.Tag = FORMOutput.GridTagSummary(summarygridEnum.summarygridValveTrans) Then
 			LocalNumParams = COMPDATA.OutputData.NumValveTransSumParamsUsed
 			ReDim LocalDisplayOrderStruct(LocalNumParams)
 			LocalDisplayOrderStruct = COMPDATA.OutputData.DisplayOrderValveTrans
-		ElseIf grid.Tag = FORMOutput.GridTagSummary(GridSummaryConstants.heattrans) Then
+		ElseIf grid.Tag = FORMOutput.GridTagSummary(summarygridEnum.summarygridHexTrans) Then
 			LocalNumParams = COMPDATA.OutputData.NumHexTransSumParamsUsed
 			ReDim LocalDisplayOrderStruct(LocalNumParams)
 			LocalDisplayOrderStruct = COMPDATA.OutputData.DisplayOrderHexTrans
-		ElseIf grid.Tag = FORMOutput.GridTagSummary(GridSummaryConstants.tanktrans) Then
+		ElseIf grid.Tag = FORMOutput.GridTagSummary(summarygridEnum.summarygridTankTrans) Then
 			LocalNumParams = COMPDATA.OutputData.NumTankTransSumParamsUsed
 			ReDim LocalDisplayOrderStruct(LocalNumParams)
 			LocalDisplayOrderStruct = COMPDATA.OutputData.DisplayOrderTankTrans
@@ -289,7 +289,7 @@ Partial Friend Class OutputForm
 
 		Call ReorderOutputColumns(grid, OldCol, NewCol, LocalNumParams, LocalDisplayOrderStruct, IsResultDiagShown)
 	End Sub
-	Private Sub ReorderOutputColumns(ByRef LocalGrid As AFTGrid, ByRef OldCol As Integer, ByVal NewCol As Integer, ByVal LocalNumParams As Integer, ByRef LocalDisplayOrderStruct() As COMPDATA.OutputDisplayStruct, Optional ByVal IsResultsDiagShown As Boolean = False)
+	Private Sub ReorderOutputColumns(ByRef LocalGrid As RENVEVIAGrid, ByRef OldCol As Integer, ByVal NewCol As Integer, ByVal LocalNumParams As Integer, ByRef LocalDisplayOrderStruct() As COMPDATA.OutputDisplayStruct, Optional ByVal IsResultsDiagShown As Boolean = False)
 		Dim TempColumnTracker As Integer = 0
 		Dim TempStruct As COMPDATA.OutputDisplayStruct = New COMPDATA.OutputDisplayStruct
 		Dim Displayindex As Integer
@@ -481,7 +481,7 @@ Partial Friend Class OutputForm
 	Private Sub GRD_PipeHeatTransfer_AfterDragColumn(ByVal eventSender As System.Object, ByVal e As C1.Win.C1FlexGrid.DragRowColEventArgs) Handles GRD_PipeHeatTransfer.AfterDragColumn
 		Dim OldCol As Integer = e.Col
 		Dim NewCol As Integer = e.Position
-		Dim grid As AFTGrid = eventSender
+		Dim grid As RENVEVIAGrid = eventSender
 		Dim LocalNumParams As Integer
 		Dim LocalDisplayOrderStruct() As COMPDATA.OutputDisplayStruct
 		Dim IsResultsDiagShown As Boolean = False

@@ -85,12 +85,12 @@ Partial Class OutputForm
 
             'get parameter from column number
             pPosition = GetOutputParameterIndex(COMPDATA.objtypesEnum.objtypePipeHTOutput, CInt(pCol - MinCol))
-            ' EMPTY means the column maps to no output parameter, so there is nothing to change.
-            If pPosition = EMPTY Then Exit Sub
+            ' -1 means the column maps to no output parameter, so there is nothing to change.
+            If pPosition = -1 Then Exit Sub
 
             Dim FORMUnitChange As New UnitChangeForm
             With FORMUnitChange
-                .ObjType = Output_Param_Change_Form.PipeHTOIpParamIndex
+                .ObjType = COMPDATA.objtypesEnum.objtypePipeHTOutput
                 .UsesUnits = PipeHTOutputParams(pPosition).UsesUnits
                 ' Uses the same MinCol-shifted column as the parameter lookup so that the display
                 ' order and the parameter match.
@@ -142,7 +142,7 @@ Partial Class OutputForm
                 Dim pCol As Integer = GRD_PipeHeatTransfer.Col - MinCol
 
                 pPosition = GetOutputParameterIndex(COMPDATA.objtypesEnum.objtypePipeHTOutput, pCol)
-                If pPosition = EMPTY Then Exit Sub
+                If pPosition = -1 Then Exit Sub
                 ' Only parameters with units get the menu; text-only columns are skipped.
                 If Not COMPDATA.PipeHTOutputParams(pPosition).UsesUnits Then
                     Exit Sub 'no units for a text only output
@@ -204,11 +204,11 @@ Partial Class OutputForm
             'get parameter from column number
             Dim pPosition As Integer = GetOutputParameterIndex(COMPDATA.objtypesEnum.objtypePipeInternal, pCol)
 
-            If pPosition = EMPTY Then Exit Sub
+            If pPosition = -1 Then Exit Sub
 
             Dim FORMUnitChange As New UnitChangeForm
             With FORMUnitChange
-                .ObjType = Output_Param_Change_Form.PipeOutputInternalIndex
+                .ObjType = COMPDATA.objtypesEnum.objtypePipeInternal
                 .UsesUnits = PipeInternalParams(pPosition).UsesUnits
                 .DisplayOrderIndex = GetDisplayIndexFromColumn(OutputData.NumPipeInternalParamsUsed, OutputData.DisplayOrderPipeInternal, pCol)
                 .OutputParameter = pPosition
@@ -252,7 +252,7 @@ Partial Class OutputForm
             If SetupQuickGraph(GRD_PipeInternal, COMPDATA.objtypesEnum.objtypePipe, PipeNum) Then
                 Dim pCol As Integer = GRD_PipeInternal.Col
                 Dim pPosition As Integer = GetOutputParameterIndex(COMPDATA.objtypesEnum.objtypePipeInternal, pCol)
-                If pPosition = EMPTY Then Exit Sub
+                If pPosition = -1 Then Exit Sub
                 ' This grid filters on TextOnlyOutput, where the other grids filter on UsesUnits.
                 If PipeInternalParams(pPosition).TextOnlyOutput Then
                     Exit Sub 'no graphing for a text only output
@@ -331,11 +331,11 @@ Partial Class OutputForm
             End If
             Dim pPosition As Integer = GetOutputParameterIndex(COMPDATA.objtypesEnum.objtypePipeOptOutput, pCol)
 
-            If pPosition = EMPTY Then Exit Sub
+            If pPosition = -1 Then Exit Sub
 
             Dim FORMUnitChange As New UnitChangeForm
             With FORMUnitChange
-                .ObjType = Output_Param_Change_Form.PipeOutputOptIndex
+                .ObjType = COMPDATA.objtypesEnum.objtypePipeOptOutput
                 .UsesUnits = PipeOptOutputParams(pPosition).UsesUnits
                 .DisplayOrderIndex = GetDisplayIndexFromColumn(OutputData.NumPipeOptParamsUsed, OutputData.DisplayOrderPipeOpt, pCol)
                 .OutputParameter = pPosition
@@ -478,7 +478,7 @@ Partial Class OutputForm
                 Param = PipeParam
                 Update = False
                 Inter = True
-                Seg = EMPTY
+                Seg = 0
                 SolutionMode = INITSOLV2
                 GetPipeOutputVars(PipeVals, Param, Units, PipeNum, Update, Inter, Seg, False, SolutionMode)
                 PipeParam = Param
@@ -526,11 +526,11 @@ Partial Class OutputForm
             End If
             Dim pPosition As Integer = GetOutputParameterIndex(COMPDATA.objtypesEnum.objtypePipe, pCol)
 
-            If pPosition = EMPTY Then Exit Sub
+            If pPosition = -1 Then Exit Sub
 
             Dim FORMUnitChange As New UnitChangeForm
             With FORMUnitChange
-                .ObjType = Output_Param_Change_Form.PipeOutputIpParamIndex
+                .ObjType = COMPDATA.objtypesEnum.objtypePipe
                 .UsesUnits = PipeOutputParams(pPosition).UsesUnits
                 .DisplayOrderIndex = GetDisplayIndexFromColumn(OutputData.NumPipeParamsUsed, OutputData.DisplayOrderPipe, pCol)
                 .OutputParameter = pPosition
@@ -580,7 +580,7 @@ Partial Class OutputForm
                     Dim pCol As Integer = GRD_PipeOutput.Col
 
                     Dim pPosition As Integer = GetOutputParameterIndex(COMPDATA.objtypesEnum.objtypePipe, pCol)
-                    If pPosition = EMPTY Then Exit Sub
+                    If pPosition = -1 Then Exit Sub
                     If Not PipeOutputParams(pPosition).UsesUnits Then
                         Exit Sub 'no units for a text only output
                     End If

@@ -168,6 +168,13 @@ Partial Friend Class OutputForm
         Next i
     End Sub
 
+    ''' <summary>
+    ''' Sets the tab stops of the general output list once the window is loaded.
+    ''' </summary>
+    Private Sub OutputForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        SetListTabs()
+    End Sub
+
     Private Sub SetListTabs()
         Dim d As Integer
         Dim NumGeneralWarningTabs As Integer = 10
@@ -336,7 +343,7 @@ Partial Friend Class OutputForm
             TimeText = ""
 
             ' The step number gets its own header line only when headers wrap.
-            If OutputData.WrapHeaders <> WrapHeadersEnum.wrapoff Then
+            If OutputData.WrapHeaders <> 0 Then
                 TimeText = LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Step", "", "", "", "") & ": " & ToSTR(Index) & vbCrLf
             End If
 
@@ -528,7 +535,7 @@ Partial Friend Class OutputForm
     End Sub
 
 
-    Private Function SetupQuickGraph(ByRef Grid1 As AFTGrid, ByRef ObjType As objtypesEnum, ByRef ObjIndex As Integer) As Boolean
+    Private Function SetupQuickGraph(ByRef Grid1 As RENVEVIAGrid, ByRef ObjType As objtypesEnum, ByRef ObjIndex As Integer) As Boolean
         'Purpose is to determine the start and end rows, columns and the object text for quick graphs
         Dim r As Integer
         Dim c As Integer

@@ -23,6 +23,23 @@ Partial Class OutputForm
         summarygridMax = 11
     End Enum
 
+    ''' <summary>
+    ''' The output grid a unit change applies to (UnitChangeForm.ObjType). The values are the
+    ''' COMPDATA.objtypesEnum numbers of each grid's table; all summary grids share OutputSumGrid.
+    ''' </summary>
+    Public Enum outputgridEnum
+        OutputJuncGrid = COMPDATA.objtypesEnum.objtypeJct
+        OutputPipeGrid = COMPDATA.objtypesEnum.objtypePipe
+        OutputPipeInternalGrid = COMPDATA.objtypesEnum.objtypePipeInternal
+        OutputPipeOptGrid = COMPDATA.objtypesEnum.objtypePipeOptOutput
+        OutputSumGrid = COMPDATA.objtypesEnum.objtypeSummaryTables
+        OutputPipeHeatTransferGrid = COMPDATA.objtypesEnum.objtypePipeHTOutput
+        OutputSlurryGrid = COMPDATA.objtypesEnum.objtypeSlurryOutput
+        OutputPipeTransGrid = COMPDATA.objtypesEnum.objtypePipeTransient
+        OutputJunctransGrid = COMPDATA.objtypesEnum.objtypeJctTransient
+        OutputSlurryTransGrid = COMPDATA.objtypesEnum.objtypeSlurryTransient
+    End Enum
+
     Friend Class SummaryGrid
         Inherits RENVEVIAGrid
 

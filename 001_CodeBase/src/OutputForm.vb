@@ -48,15 +48,15 @@ Partial Friend Class OutputForm
     Public WithEvents BTN_TimeStep_BackOne As System.Windows.Forms.Button
     Public WithEvents LBL_TimeStep As System.Windows.Forms.Label
     Public WithEvents PIC_TimeStep As System.Windows.Forms.Panel
-    Public WithEvents GRD_PipeOutput As AFTGrid
-    Public WithEvents GRD_JunctionLoss As AFTGrid
+    Public WithEvents GRD_PipeOutput As RENVEVIAGrid
+    Public WithEvents GRD_JunctionLoss As RENVEVIAGrid
     Public WithEvents LST_GeneralWarnings As System.Windows.Forms.ListBox
     Public WithEvents LST_GeneralOutput As System.Windows.Forms.ListBox
-    Public WithEvents GRD_PipeComposition As AFTGrid
-    Public WithEvents GRD_JctComposition As AFTGrid
-    Public WithEvents GRD_PipeConstraints As AFTGrid
-    Public WithEvents GRD_PipeOptOutput As AFTGrid
-    Public WithEvents GRD_CostReport As AFTGrid
+    Public WithEvents GRD_PipeComposition As RENVEVIAGrid
+    Public WithEvents GRD_JctComposition As RENVEVIAGrid
+    Public WithEvents GRD_PipeConstraints As RENVEVIAGrid
+    Public WithEvents GRD_PipeOptOutput As RENVEVIAGrid
+    Public WithEvents GRD_CostReport As RENVEVIAGrid
     Friend WithEvents TAB_GeneralOutput As C1.Win.C1Command.C1DockingTab
     Friend WithEvents TAB_Warnings As C1.Win.C1Command.C1DockingTabPage
     Friend WithEvents TAB_General As C1.Win.C1Command.C1DockingTabPage
@@ -67,11 +67,11 @@ Partial Friend Class OutputForm
     Friend WithEvents lbltop As System.Windows.Forms.Label
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
     Friend WithEvents pnlTabs As AFTPanel
-    Friend WithEvents P3 As AFTPanelXpand
+    Friend WithEvents P3 As RENVEVIAPanelXpand
     Friend WithEvents s2 As System.Windows.Forms.Splitter
-    Friend WithEvents P2 As AFTPanelXpand
+    Friend WithEvents P2 As RENVEVIAPanelXpand
     Friend WithEvents s1 As System.Windows.Forms.Splitter
-    Friend WithEvents P1 As AFTPanelXpand
+    Friend WithEvents P1 As RENVEVIAPanelXpand
     Friend WithEvents mQuickGraphUnits As System.Windows.Forms.ContextMenuStrip
     Friend WithEvents mQuickGraph As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mChangeUnits As System.Windows.Forms.ToolStripMenuItem
@@ -81,7 +81,7 @@ Partial Friend Class OutputForm
     Friend WithEvents RibbonButton1 As C1.Win.C1Ribbon.RibbonButton
     Friend WithEvents pnlPipeTimeSlider As System.Windows.Forms.Panel
     Friend WithEvents Panel3 As System.Windows.Forms.Panel
-    Friend WithEvents AftListCopy1 As AFTListCopy
+    Friend WithEvents AftListCopy1 As RENVEVIAListCopy
     Friend WithEvents mPipeHxResultsDiagram As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mPumpResultsDiagram As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mValveResultsDiagram As System.Windows.Forms.ToolStripMenuItem
@@ -132,7 +132,7 @@ Partial Friend Class OutputForm
     Private QuickColumnX As Integer
     Private QuickColumnY As Integer
     Private ObjectText As String
-    Private QuickGrid As AFTGrid
+    Private QuickGrid As RENVEVIAGrid
 
     'Tag strings
 

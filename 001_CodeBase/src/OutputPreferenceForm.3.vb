@@ -1,4 +1,4 @@
-Partial Public Class OutputPreferenceForm
+Partial Friend Class OutputPreferenceForm
     Inherits System.Windows.Forms.Form
 
     Public WithEvents BTN_ClearColors As System.Windows.Forms.Button

@@ -368,13 +368,13 @@ Partial Friend Class OutputPreferenceForm
         ' Units stored in the display order take precedence when the parameter uses units.
         ' Otherwise the preferred units for its unit type are used and saved. Because And does not
         ' short-circuit, UsesUnits() is called even when UnitsExist returns False.
-        If UnitsExist(LocalDispOrder.OutputDisplayUnits) And LocalOutputObj.UsesUnits() Then
+        If UnitsExist(LocalDispOrder.OutputDisplayUnits) And LocalOutputObj.UsesUnits Then
             ' The leading tab leaves column 0 empty for the move picture, and AddItem splits the
             ' text on tabs. For example, a name P and units U give vbTab & "P" & vbTab & "U",
             ' which fills columns 1 and 2.
             TempStr = vbTab & TempStr & vbTab & LocalDispOrder.OutputDisplayUnits
             LocalUnitType = LocalOutputObj.UnitType
-        ElseIf LocalOutputObj.UsesUnits() Then
+        ElseIf LocalOutputObj.UsesUnits Then
             TempUnits = ParameterData.PreferredUnits(LocalOutputObj.UnitType)
             TempStr = vbTab & TempStr & vbTab & TempUnits
             LocalDispOrder.OutputDisplayUnits = TempUnits
@@ -417,5 +417,13 @@ Partial Friend Class OutputPreferenceForm
         WorkingShownParamRow = NewRow
 
     End Sub
+
+    ''' <summary>
+    ''' Marks a units cell of GRD_OutputTypeParamsShown that offers a units drop-down.
+    ''' </summary>
+    Private Enum eOutputSettingImageID
+        oeqIconNone = 0
+        oeqIconDropDown = 1
+    End Enum
 
 End Class

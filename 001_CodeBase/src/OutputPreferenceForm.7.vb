@@ -404,4 +404,132 @@ BTN_AppDefaults_Click_Error:
     End Sub
 
 
+    ''' <summary>
+    ''' Moves the shown parameter at position SourceIndex of the working output type's display
+    ''' order to position TargetIndex; the entries between shift one place toward SourceIndex.
+    ''' Grid row i of GRD_OutputTypeParamsShown shows display order entry i.
+    ''' </summary>
+    Private Sub MoveShownParam(ByVal SourceIndex As Integer, ByVal TargetIndex As Integer)
+        Dim NumParamsUsed As Integer
+        Dim DisplayOrder() As COMPDATA.OutputDisplayStruct = Nothing
+        Dim Moved As COMPDATA.OutputDisplayStruct
+        Dim i As Integer
+
+        If SourceIndex = TargetIndex Then Exit Sub
+        If Not OUTPUT.GetDisplayOrderForType(WorkingOutputType, NumParamsUsed, DisplayOrder) Then Exit Sub
+        If SourceIndex < 1 Or SourceIndex > NumParamsUsed Or TargetIndex < 1 Or TargetIndex > NumParamsUsed Then Exit Sub
+
+        Moved = DisplayOrder(SourceIndex)
+        If SourceIndex < TargetIndex Then
+            For i = SourceIndex To TargetIndex - 1
+                DisplayOrder(i) = DisplayOrder(i + 1)
+            Next i
+        Else
+            For i = SourceIndex To TargetIndex + 1 Step -1
+                DisplayOrder(i) = DisplayOrder(i - 1)
+            Next i
+        End If
+        DisplayOrder(TargetIndex) = Moved
+
+    End Sub
+
+    ''' <summary>
+    ''' Lists the name and description of parameter ParamID of the working output type.
+    ''' </summary>
+    Private Sub ShowOutputParamDiscription(ByVal ParamID As Integer)
+        Dim Param As COutputParam
+
+        If EXE_Mode Then On Error Resume Next
+        Param = OUTPUT.GetOutputParameter(WorkingOutputType, ParamID)
+        If Param Is Nothing Then Exit Sub
+        With LVW_OutParamDescription.Items
+            .Add("Parameter").SubItems.Add(Param.OutputCtrlName)
+            .Add("Description").SubItems.Add(Param.Description)
+        End With
+    End Sub
+
+    ''' <summary>
+    ''' Gives every shown parameter whose units belong to unit family FamilyType the units
+    ''' NewUnits: in the working output type only, or in every output type. The rows of
+    ''' GRD_OutputTypeParamsShown (column 0 data holds each row's unit family) are updated too.
+    ''' </summary>
+    Private Sub SetAllUnitsForFamily(ByVal FamilyType As Integer, ByVal NewUnits As String, ByVal CurrentTypeOnly As Boolean)
+        Dim ObjTypes() As COMPDATA.objtypesEnum = {objtypesEnum.objtypePipe, objtypesEnum.objtypePipeTransient, objtypesEnum.objtypePipeHTOutput, _
+            objtypesEnum.objtypeJct, objtypesEnum.objtypeJctTransient, objtypesEnum.objtypePumpSummary, objtypesEnum.objtypePumpTransient, _
+            objtypesEnum.objtypeValveSummary, objtypesEnum.objtypeValveTransient, objtypesEnum.objtypeHexSummary, objtypesEnum.objtypeHexTransient, _
+            objtypesEnum.objtypeTankSummary, objtypesEnum.objtypeTankTransient, objtypesEnum.objtypePipeOptOutput, objtypesEnum.objtypeCostReport, _
+            objtypesEnum.objtypeSlurryOutput, objtypesEnum.objtypeSlurryTransient, objtypesEnum.objtypeForceSet}
+        Dim ObjType As COMPDATA.objtypesEnum
+        Dim NumParamsUsed As Integer
+        Dim DisplayOrder() As COMPDATA.OutputDisplayStruct = Nothing
+        Dim Param As COutputParam
+        Dim i As Integer
+
+        If EXE_Mode Then On Error Resume Next
+
+        For Each ObjType In ObjTypes
+            If CurrentTypeOnly And ObjType <> WorkingOutputType Then Continue For
+            If Not OUTPUT.GetDisplayOrderForType(ObjType, NumParamsUsed, DisplayOrder) Then Continue For
+            For i = 1 To NumParamsUsed
+                Param = OUTPUT.GetOutputParameter(ObjType, DisplayOrder(i).ParamID)
+                If Param IsNot Nothing Then
+                    If Param.UsesUnits And Param.UnitType = FamilyType Then DisplayOrder(i).OutputDisplayUnits = NewUnits
+                End If
+            Next i
+        Next ObjType
+
+        With GRD_OutputTypeParamsShown
+            For i = 1 To .Rows - 1
+                If CInt(.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpData, i, 0, i, 0)) = FamilyType Then .TextMatrix(i, 2) = NewUnits
+            Next i
+        End With
+    End Sub
+
+    Private Sub SizeMultiScenColorGrid()
+        SizeGridGeneric(GRD_ScenarioColors, 10)
+    End Sub
+
+    ''' <summary>
+    ''' The list text of junction delta J (0 is the scratch entry of a new delta): the parameter,
+    ''' its units and the two junctions, each marked inlet (positive index) or outlet (negative).
+    ''' </summary>
+    Private Function BuildDeltaString(ByVal J As Integer) As String
+        Dim Result As String
+
+        With JctDeltas(J)
+            Result = ""
+            If CMB_Parameters.AFTListGetIndex(.DeltaType) >= 0 Then Result = CMB_Parameters.AFTList(CMB_Parameters.AFTListGetIndex(.DeltaType)).Name
+            If UnitsExist(.JctDeltaUnits) Then Result = Result & " (" & .JctDeltaUnits & ")"
+            Result = Result & ": J" & ToSTR(JctObj(System.Math.Abs(.UpJct)).Number)
+            If .UpJct > 0 Then Result = Result & " Inlet" Else Result = Result & " Outlet"
+            Result = Result & " - J" & ToSTR(JctObj(System.Math.Abs(.DownJct)).Number)
+            If .DownJct > 0 Then Result = Result & " Inlet" Else Result = Result & " Outlet"
+        End With
+        Return Result
+    End Function
+
+    ''' <summary>
+    ''' Drops the junction deltas whose upstream or downstream junction no longer exists, keeping
+    ''' the others in order.
+    ''' </summary>
+    Private Sub CheckJctDeltas()
+        Dim J As Integer
+        Dim Kept As Integer
+        Dim Up As Integer
+        Dim Down As Integer
+
+        Kept = 0
+        For J = 1 To NumJctDeltas
+            Up = System.Math.Abs(JctDeltas(J).UpJct)
+            Down = System.Math.Abs(JctDeltas(J).DownJct)
+            If Up >= 1 And Up <= MaxJctIndex And Down >= 1 And Down <= MaxJctIndex Then
+                If JctObj(Up) IsNot Nothing And JctObj(Down) IsNot Nothing Then
+                    Kept = Kept + 1
+                    JctDeltas(Kept) = JctDeltas(J)
+                End If
+            End If
+        Next J
+        NumJctDeltas = Kept
+    End Sub
+
 End Class

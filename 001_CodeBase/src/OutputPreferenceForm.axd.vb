@@ -118,79 +118,79 @@ Partial Friend Class OutputPreferenceForm
             For index = 0 To 14
                 ' Two tabs give each new row three cells.
                 .AddItem(vbTab & vbTab)
-                .Cell(CellPropertySettings.flexcpChecked, index, 0, index, 0) = Classic.CellCheckedSettings.flexUnchecked
-                .Cell(CellPropertySettings.flexcpPictureAlignment, index, 0, index, 0) = Classic.AlignmentSettings.flexAlignCenterCenter
+                .Cell(Classic.CellPropertySettings.flexcpChecked, index, 0, index, 0) = Classic.CellCheckedSettings.flexUnchecked
+                .Cell(Classic.CellPropertySettings.flexcpPictureAlignment, index, 0, index, 0) = Classic.AlignmentSettings.flexAlignCenterCenter
             Next
 
-            .Cell(CellPropertySettings.flexcpText, 0, 1, 0, 1) = "Title and File Name"
+            .Cell(Classic.CellPropertySettings.flexcpText, 0, 1, 0, 1) = "Title and File Name"
             .IsSubtotal(0) = True
             .RowOutlineLevel(0) = 0
 
-            .Cell(CellPropertySettings.flexcpText, 1, 1, 1, 1) = "Iterations and Tolerances"
+            .Cell(Classic.CellPropertySettings.flexcpText, 1, 1, 1, 1) = "Iterations and Tolerances"
             .IsSubtotal(1) = True
             .RowOutlineLevel(1) = 0
 
-            .Cell(CellPropertySettings.flexcpText, 2, 1, 2, 1) = "Model Fluid Data"
+            .Cell(Classic.CellPropertySettings.flexcpText, 2, 1, 2, 1) = "Model Fluid Data"
             .IsSubtotal(2) = True
             .RowOutlineLevel(2) = 0
 
-            .Cell(CellPropertySettings.flexcpText, 3, 1, 3, 1) = "Overall Pressures, Temperatures and Flows"
+            .Cell(Classic.CellPropertySettings.flexcpText, 3, 1, 3, 1) = "Overall Pressures, Temperatures and Flows"
             .IsSubtotal(3) = True
             .RowOutlineLevel(3) = 0
 
-            .Cell(CellPropertySettings.flexcpText, 4, 1, 4, 1) = "Detailed Compressor/Fan Information"
+            .Cell(Classic.CellPropertySettings.flexcpText, 4, 1, 4, 1) = "Detailed Compressor/Fan Information"
             .IsSubtotal(4) = True
             .RowOutlineLevel(4) = 0
 
-            .Cell(CellPropertySettings.flexcpText, 5, 1, 5, 1) = "Detailed Valve Information"
+            .Cell(Classic.CellPropertySettings.flexcpText, 5, 1, 5, 1) = "Detailed Valve Information"
             .IsSubtotal(5) = True
             .RowOutlineLevel(5) = 0
 
-            .Cell(CellPropertySettings.flexcpText, 6, 1, 6, 1) = vbTab & "Control Valve"
+            .Cell(Classic.CellPropertySettings.flexcpText, 6, 1, 6, 1) = vbTab & "Control Valve"
             .RowOutlineLevel(6) = 1
             .IsSubtotal(6) = False
 
-            .Cell(CellPropertySettings.flexcpText, 7, 1, 7, 1) = vbTab & "Relief Valve"
+            .Cell(Classic.CellPropertySettings.flexcpText, 7, 1, 7, 1) = vbTab & "Relief Valve"
             .RowOutlineLevel(7) = 1
             .IsSubtotal(7) = False
 
-            .Cell(CellPropertySettings.flexcpText, 8, 1, 8, 1) = vbTab & "Check Valve"
+            .Cell(Classic.CellPropertySettings.flexcpText, 8, 1, 8, 1) = vbTab & "Check Valve"
             .RowOutlineLevel(8) = 1
             .IsSubtotal(8) = False
 
-            .Cell(CellPropertySettings.flexcpText, 9, 1, 9, 1) = vbTab & "Valve"
+            .Cell(Classic.CellPropertySettings.flexcpText, 9, 1, 9, 1) = vbTab & "Valve"
             .RowOutlineLevel(9) = 1
             .IsSubtotal(9) = False
 
-            .Cell(CellPropertySettings.flexcpText, 10, 1, 10, 1) = vbTab & "Three-Way Valve"
+            .Cell(Classic.CellPropertySettings.flexcpText, 10, 1, 10, 1) = vbTab & "Three-Way Valve"
             .RowOutlineLevel(10) = 1
             .IsSubtotal(10) = False
 
-            .Cell(CellPropertySettings.flexcpText, 11, 1, 11, 1) = "Detailed Heat Exchanger Information"
+            .Cell(Classic.CellPropertySettings.flexcpText, 11, 1, 11, 1) = "Detailed Heat Exchanger Information"
             .RowOutlineLevel(11) = 0
             .IsSubtotal(11) = True
 
-            .Cell(CellPropertySettings.flexcpText, 12, 1, 12, 1) = "Detailed Tank Information"
+            .Cell(Classic.CellPropertySettings.flexcpText, 12, 1, 12, 1) = "Detailed Tank Information"
             .RowOutlineLevel(12) = 0
             .IsSubtotal(12) = True
 
-            .Cell(CellPropertySettings.flexcpText, 13, 1, 13, 1) = "Show Solution Balance Summary"
+            .Cell(Classic.CellPropertySettings.flexcpText, 13, 1, 13, 1) = "Show Solution Balance Summary"
             .RowOutlineLevel(13) = 0
             .IsSubtotal(13) = True
 
             ' Only the label of row 14 depends on the sizing method. Its position stays the
             ' same.
             If GSPM_sizing_method = CStr(GSPMC_AUTOMATED_SIZING) Then
-                .Cell(CellPropertySettings.flexcpText, 14, 1, 14, 1) = "Show Detailed GSC Search Parameters" ' Missing in DB
+                .Cell(Classic.CellPropertySettings.flexcpText, 14, 1, 14, 1) = "Show Detailed GSC Search Parameters" ' Missing in DB
             Else
-                .Cell(CellPropertySettings.flexcpText, 14, 1, 14, 1) = "Show Detailed Sizing Parameters" ' Missing in DB
+                .Cell(Classic.CellPropertySettings.flexcpText, 14, 1, 14, 1) = "Show Detailed Sizing Parameters" ' Missing in DB
             End If
             .RowOutlineLevel(14) = 0
             .IsSubtotal(14) = True
 
             ' Rows 6 to 10 are the level-1 children of the valve row and are drawn in blue.
             For index = 6 To 10
-                .Cell(CellPropertySettings.flexcpForeColor, index, 1, index, 1) = Color.Blue
+                .Cell(Classic.CellPropertySettings.flexcpForeColor, index, 1, index, 1) = Color.Blue
             Next index
 
             ' Row 14 is hidden unless GSC is enabled or automated sizing is used somewhere.

@@ -13,10 +13,10 @@ Partial Class Output_Form
 #Region "Class Variable and Enum Declarations"
 
     ''' <summary>
-    ''' Differs from AFTGrid only by carrying an index of its own.
+    ''' Differs from RENVEVIAGrid only by carrying an index of its own.
     ''' </summary>
     Friend Class SummaryGrid
-        Inherits AFTGrid
+        Inherits RENVEVIAGrid
 
         Private mvarSummaryGridIndex As Integer
 
@@ -34,7 +34,7 @@ Partial Class Output_Form
     End Class
 
     Friend Class JunctionConstraintsGrid
-        Inherits AFTGrid
+        Inherits RENVEVIAGrid
 
         Private mvarConstraintsGridIndex As Integer
 
@@ -52,7 +52,7 @@ Partial Class Output_Form
     End Class
 
     Friend Class JunctionOutputGrid
-        Inherits AFTGrid
+        Inherits RENVEVIAGrid
 
         Private mvarOutputGridIndex As Integer
 

@@ -12,7 +12,7 @@ Partial Friend Class Output_Form
     ''' visibility it had before this call. CellType is one of "Copy", "Row", "Column", "Table" or
     ''' "Cell"; any other value changes nothing but QuickGrid.
     ''' </summary>
-    Private Sub CreateRightClickMenu(ByVal CellType As String, ByVal GridType As String, ByRef grd As AFTGrid, ByVal MouseLocation As Point)
+    Private Sub CreateRightClickMenu(ByVal CellType As String, ByVal GridType As String, ByRef grd As RENVEVIAGrid, ByVal MouseLocation As Point)
         'This sub sets up a customizable right click menu for the flexgrid it is passed in
         Dim ObjectType As ComponentData.objtypesEnum
         Dim TextOnlyOutput As Boolean
@@ -329,9 +329,9 @@ Partial Friend Class Output_Form
 
         End Select
     End Sub
-    Sub SetNoteMenu(ByVal grd As AFTGrid, ByVal MouseLocation As Point)
+    Sub SetNoteMenu(ByVal grd As RENVEVIAGrid, ByVal MouseLocation As Point)
         'Get cell data
-        Dim aftCell As AFTGrid.AFTCellDataStruct
+        Dim aftCell As RENVEVIAGrid.AFTCellDataStruct
         ' The row header in column 0 must read as a number once any "x" is removed, so "x12"
         ' passes while a text header such as "Total" does not.
         Dim rowNumOk As Boolean = IsNumeric(grd.Cell(CellPropertySettings.flexcpText, grd.Row, 0).ToString.Replace("x", ""))
@@ -366,13 +366,13 @@ Partial Friend Class Output_Form
         End If
     End Sub
     Private Sub mAddNote_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mNoteAdd.Click
-        Dim aftGrd As CodeBase.AFTGrid
-        Dim aftCell As AFTGrid.AFTCellDataStruct
+        Dim aftGrd As CodeBase.RENVEVIAGrid
+        Dim aftCell As RENVEVIAGrid.AFTCellDataStruct
         Dim cellx As Single
         Dim celly As Single
         Dim cellWidth As Single
-        If TypeOf sender.tag Is AFTGrid Then
-            aftGrd = CType(sender.tag, AFTGrid)
+        If TypeOf sender.tag Is RENVEVIAGrid Then
+            aftGrd = CType(sender.tag, RENVEVIAGrid)
 
             aftCell = aftGrd.Cell(CellPropertySettings.flexcpData, aftGrd.Row, aftGrd.Col)
 
@@ -406,11 +406,11 @@ Partial Friend Class Output_Form
     End Sub
 
     Private Sub mNoteCopy_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mNoteCopy.Click
-        Dim aftGrd As CodeBase.AFTGrid
-        Dim aftCell As AFTGrid.AFTCellDataStruct
+        Dim aftGrd As CodeBase.RENVEVIAGrid
+        Dim aftCell As RENVEVIAGrid.AFTCellDataStruct
 
-        If TypeOf sender.tag Is AFTGrid Then
-            aftGrd = CType(sender.tag, AFTGrid)
+        If TypeOf sender.tag Is RENVEVIAGrid Then
+            aftGrd = CType(sender.tag, RENVEVIAGrid)
             aftCell = aftGrd.Cell(CellPropertySettings.flexcpData, aftGrd.Row, aftGrd.Col)
             NoteForm.LoadNote(aftCell.NoteId)
             ' Clipboard.SetText throws on a null or empty string, so a note with empty text raises
@@ -420,13 +420,13 @@ Partial Friend Class Output_Form
     End Sub
 
     Private Sub mNoteEdit_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mNoteEdit.Click
-        Dim aftGrd As CodeBase.AFTGrid
-        Dim aftCell As AFTGrid.AFTCellDataStruct
+        Dim aftGrd As CodeBase.RENVEVIAGrid
+        Dim aftCell As RENVEVIAGrid.AFTCellDataStruct
         Dim cellx As Single
         Dim celly As Single
         Dim cellWidth As Single
-        If TypeOf sender.tag Is AFTGrid Then
-            aftGrd = CType(sender.tag, AFTGrid)
+        If TypeOf sender.tag Is RENVEVIAGrid Then
+            aftGrd = CType(sender.tag, RENVEVIAGrid)
 
             aftCell = aftGrd.Cell(CellPropertySettings.flexcpData, aftGrd.Row, aftGrd.Col)
             NoteForm.LoadNote(aftCell.NoteId)
@@ -452,11 +452,11 @@ Partial Friend Class Output_Form
     End Sub
 
     Private Sub mNoteDelete_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mNoteDelete.Click
-        Dim aftGrd As CodeBase.AFTGrid
-        Dim aftCell As AFTGrid.AFTCellDataStruct
+        Dim aftGrd As CodeBase.RENVEVIAGrid
+        Dim aftCell As RENVEVIAGrid.AFTCellDataStruct
 
-        If TypeOf sender.tag Is AFTGrid Then
-            aftGrd = CType(sender.tag, AFTGrid)
+        If TypeOf sender.tag Is RENVEVIAGrid Then
+            aftGrd = CType(sender.tag, RENVEVIAGrid)
             aftCell = aftGrd.Cell(CellPropertySettings.flexcpData, aftGrd.Row, aftGrd.Col)
             OutputNotesMgr.NoteDelete(aftCell.NoteId)
             ' Resetting NoteId to 0 after deleting makes the next right-click offer Add again,

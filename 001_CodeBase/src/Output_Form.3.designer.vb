@@ -11,11 +11,11 @@ Partial Class Output_Form
     Friend WithEvents lbltop As System.Windows.Forms.Label
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
     Friend WithEvents pnlTabs As AFT.AFTPanel
-    Friend WithEvents P3 As AFT.AFTPanelXpand
+    Friend WithEvents P3 As AFT.RENVEVIAPanelXpand
     Friend WithEvents s2 As System.Windows.Forms.Splitter
-    Friend WithEvents P2 As AFT.AFTPanelXpand
+    Friend WithEvents P2 As AFT.RENVEVIAPanelXpand
     Friend WithEvents s1 As System.Windows.Forms.Splitter
-    Friend WithEvents P1 As AFT.AFTPanelXpand
+    Friend WithEvents P1 As AFT.RENVEVIAPanelXpand
     Friend WithEvents mQuickGraphUnits As System.Windows.Forms.ContextMenuStrip
     Friend WithEvents mQuickGraph As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mChangeUnits As System.Windows.Forms.ToolStripMenuItem
@@ -26,11 +26,11 @@ Partial Class Output_Form
     Public WithEvents BTN_TransientGrid_ToBeginning As System.Windows.Forms.Button
     Public WithEvents BTN_TransientGrid_BackOne As System.Windows.Forms.Button
     Public WithEvents LBL_Directions As System.Windows.Forms.Label
-    Friend WithEvents AftListCopy1 As AftListCopy
+    Friend WithEvents AftListCopy1 As RENVEVIAListCopy
     Friend WithEvents mPipeHxResultsDiagram As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mPumpResultsDiagram As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mValveResultsDiagram As System.Windows.Forms.ToolStripMenuItem
-    Public WithEvents GRD_ForceSummary As AFTGrid
+    Public WithEvents GRD_ForceSummary As RENVEVIAGrid
     Public WithEvents LST_PFA As System.Windows.Forms.ListBox
     Friend WithEvents mExcelSep As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents mExcelLinkAdd As System.Windows.Forms.ToolStripMenuItem

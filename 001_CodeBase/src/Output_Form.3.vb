@@ -132,7 +132,7 @@ Partial Friend Class Output_Form
   Private Sub GRD_PipeOptOutput_AfterDragColumn(ByVal eventSender As Object, ByVal eventArgs As C1.Win.C1FlexGrid.DragRowColEventArgs) Handles GRD_PipeOptOutput.AfterDragColumn
     Dim NewPosition As Integer = eventArgs.Col
     Dim FromPosition As Integer = eventArgs.Position
-    Dim DRID As AFTGrid = CType(eventSender, AFTGrid)
+    Dim DRID As RENVEVIAGrid = CType(eventSender, RENVEVIAGrid)
 
     Dim NumPipeOptParamsUsed As Integer = OutputData.NumPipeOptParamsUsed
 
@@ -196,7 +196,7 @@ Partial Friend Class Output_Form
   Private Sub GRD_PipeOutput_AfterDragColumn(ByVal eventSender As Object, ByVal eventArgs As C1.Win.C1FlexGrid.DragRowColEventArgs) Handles GRD_PipeOutput.AfterDragColumn
     Dim NewPosition As Integer = eventArgs.Col
     Dim FromPosition As Integer = eventArgs.Position
-    Dim DRID As AFTGrid = CType(eventSender, AFTGrid)
+    Dim DRID As RENVEVIAGrid = CType(eventSender, RENVEVIAGrid)
 
     Dim NumPipeParamsUsed As Integer = OutputData.NumPipeParamsUsed
     Dim HoldDisplayOrderPipe(NumPipeParamsUsed) As OutputDisplayStruct
@@ -346,7 +346,7 @@ Partial Friend Class Output_Form
   Private Sub GRD_TransientPipeOutput_AfterDragColumn(ByVal eventSender As Object, ByVal eventArgs As C1.Win.C1FlexGrid.DragRowColEventArgs) Handles GRD_TransientPipeOutput.AfterDragColumn
     Dim NewPosition As Integer = eventArgs.Col
     Dim FromPosition As Integer = eventArgs.Position
-    Dim DRID As AFTGrid = CType(eventSender, AFTGrid)
+    Dim DRID As RENVEVIAGrid = CType(eventSender, RENVEVIAGrid)
 
     Dim NumPipeTransParamsUsed As Integer = OutputData.NumPipeTransParamsUsed
 

@@ -390,7 +390,7 @@ Partial Friend Class Output_Form
 
     End Sub
 
-    Private Function SetupQuickGraph(ByRef Grid1 As AFTGrid, ByRef ObjType As objtypesEnum, ByRef ObjIndex As Integer) As Boolean
+    Private Function SetupQuickGraph(ByRef Grid1 As RENVEVIAGrid, ByRef ObjType As objtypesEnum, ByRef ObjIndex As Integer) As Boolean
         Dim BadGraph As Boolean = False
         Dim iRow As Integer
         Dim iCol As Integer

@@ -319,8 +319,8 @@ Partial Friend Class Output_Form
     End Sub
 
     Private Sub mFindOnWorkspace_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mFindOnWorkspace.Click
-        If TypeOf Me.ActiveControl Is AFTGrid Then
-            Dim TestGrid As AFTGrid = Me.ActiveControl
+        If TypeOf Me.ActiveControl Is RENVEVIAGrid Then
+            Dim TestGrid As RENVEVIAGrid = Me.ActiveControl
             ' Both parts come from the current cell. A -1 in either means the row has no workspace
             ' object to go to.
             Dim objData = TestGrid.GetObjectTypeAndTag(TestGrid.Row, TestGrid.Col)
@@ -367,7 +367,7 @@ Partial Friend Class Output_Form
     ''' The quick-graph menu opens only for a column that maps to an output parameter with graphable
     ''' output. Any other column returns silently with no menu.
     ''' </summary>
-    Public Sub ShowQuickGraph(grd As AFTGrid, objtype As objtypesEnum, x As Integer, y As Integer)
+    Public Sub ShowQuickGraph(grd As RENVEVIAGrid, objtype As objtypesEnum, x As Integer, y As Integer)
         Dim OutputParamIndex As Integer
         Dim outputcolumn As Integer = grd.Col
         OutputParamIndex = GetOutputParameterIndex(objtype, outputcolumn)

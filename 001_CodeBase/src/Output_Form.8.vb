@@ -13,13 +13,13 @@ Partial Friend Class Output_Form
     ''' Shared right-click handler for every result grid. It records the clicked cell, selects the
     ''' row, column, cell or whole table, and shows the context menu for the grid's tab. The grid is
     ''' returned only when the code reaches the end. Every early Exit Function leaves the result
-    ''' Nothing: a sender that is not an AFTGrid, Popup = -1, an unmapped column, or a non-summary
+    ''' Nothing: a sender that is not an RENVEVIAGrid, Popup = -1, an unmapped column, or a non-summary
     ''' grid on P1.
     ''' </summary>
-    Private Function Global_MouseDown(sender As Object, e As MouseEventArgs) As AFTGrid
+    Private Function Global_MouseDown(sender As Object, e As MouseEventArgs) As RENVEVIAGrid
 
-        If Not TypeOf sender Is AFTGrid Then Exit Function
-        Dim Grid = DirectCast(sender, AFTGrid)
+        If Not TypeOf sender Is RENVEVIAGrid Then Exit Function
+        Dim Grid = DirectCast(sender, RENVEVIAGrid)
         ' Grid-relative mouse position offset by the grid's own Left and Top. For example, e.X =
         ' 10 with Grid.Left = 5 gives pt.X = 15.
         Dim pt As New Point(e.X + Grid.Left, e.Y + Grid.Top)
@@ -535,7 +535,7 @@ Partial Friend Class Output_Form
     ''' </summary>
     Private Sub GRD_PipeSlurry_MouseDown(Sender As Object, e As System.Windows.Forms.MouseEventArgs)
 
-        Dim Pipe As AFTGrid = Global_MouseDown(Sender, e)
+        Dim Pipe As RENVEVIAGrid = Global_MouseDown(Sender, e)
 
         Dim ComponentNumber As Integer
 
@@ -560,7 +560,7 @@ Partial Friend Class Output_Form
     ''' </summary>
     Private Sub GRD_PipeSlurryTransient_MouseDown(Sender As Object, e As System.Windows.Forms.MouseEventArgs)
 
-        Dim Pipe As AFTGrid = Global_MouseDown(Sender, e)
+        Dim Pipe As RENVEVIAGrid = Global_MouseDown(Sender, e)
 
         Dim ComponentNumber As Integer
 
@@ -577,7 +577,7 @@ Partial Friend Class Output_Form
 
     Private Sub GRD_JunctionTransient_MouseDown(Sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles GRD_JunctionTransient.MouseDown
 
-        Dim GRD_JunctionTransient As AFTGrid = Global_MouseDown(Sender, e)
+        Dim GRD_JunctionTransient As RENVEVIAGrid = Global_MouseDown(Sender, e)
         Dim ComponentNumber As Integer
         Dim QuickGraphIndex As Integer
 
@@ -586,7 +586,7 @@ Partial Friend Class Output_Form
 
     Private Sub GRD_PipeHeatTransfer_MouseDown(Sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles GRD_PipeHeatTransfer.MouseDown
 
-        Dim GRD_PipeHeatTransfer As AFTGrid = Global_MouseDown(Sender, e)
+        Dim GRD_PipeHeatTransfer As RENVEVIAGrid = Global_MouseDown(Sender, e)
         Dim ColShift As Integer = ComponentData.OutputData.ShowResultsDiagCol
 
         If Popup = -1 Then Exit Sub
@@ -671,7 +671,7 @@ Partial Friend Class Output_Form
         If Popup = -1 Then Exit Sub
         Dim ComponentNumber As Integer
 
-        Dim Grid As AFTGrid = Global_MouseDown(Sender, e)
+        Dim Grid As RENVEVIAGrid = Global_MouseDown(Sender, e)
 
         If e.Button = MouseButtons.Right Then
             ' A row header click opens the data pop-up for that row's pipe instead of a menu.
@@ -688,7 +688,7 @@ Partial Friend Class Output_Form
 
     Private Sub GRD_TransientPipeOutput_MouseDown(Sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles GRD_TransientPipeOutput.MouseDown
 
-        Dim GRD_TransientPipeOutput As AFTGrid = Global_MouseDown(Sender, e)
+        Dim GRD_TransientPipeOutput As RENVEVIAGrid = Global_MouseDown(Sender, e)
         Dim KeyCode As Integer
         Dim index As Integer
         Dim Col As Integer

@@ -48,7 +48,7 @@ Partial Friend Class Output_Form
         Dim NumRows As Integer
         Dim WorkingFormDialog As Cancel_Form
 
-        Dim CellData(,) As AFTGrid.AFTCellDataStruct
+        Dim CellData(,) As RENVEVIAGrid.AFTCellDataStruct
         Dim PipeSlurryIndEnum As Integer
         Dim PipeTransientIND As Integer
 
@@ -251,7 +251,7 @@ Partial Friend Class Output_Form
             ' AddItem restores only text, so each cell's data object is copied here and written
             ' back after the rebuild.
             For Col = 0 To GridData.Cols - 1
-                CellData(x, Col) = DirectCast(GridData.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpData, x, Col), AFTGrid.AFTCellDataStruct)
+                CellData(x, Col) = DirectCast(GridData.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpData, x, Col), RENVEVIAGrid.AFTCellDataStruct)
             Next Col
 
         Next x

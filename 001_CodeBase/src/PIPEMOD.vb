@@ -1,6 +1,30 @@
 Option Compare Text
 
 Module PIPEMod
+
+    ' Pipe geometries (CPipe.Geometry), as GlobalMod.PipeGeomEnum; a pipe given by flow area and
+    ' hydraulic diameter is non-cylindrical.
+    Public Enum geometryEnum
+        Cylinder = PipeGeomEnum.pipeGeomCylindrical
+        Annulus = PipeGeomEnum.pipeGeomAnnulus
+        FlowArea = PipeGeomEnum.pipeGeomNonCylinder
+        Hydraulic = PipeGeomEnum.pipeGeomNonCylinder
+        Duct = PipeGeomEnum.pipeGeomRectangular
+        rectangle = PipeGeomEnum.pipeGeomRectangular
+        coil = PipeGeomEnum.pipeGeomHelical
+        pipegeometryNONCYLINDER = PipeGeomEnum.pipeGeomNonCylinder
+    End Enum
+
+    ' Viscosity models offered for settling slurries (numbers after those of
+    ' CViscosityModel.GetViscText, which has none of them), and the constant viscosity.
+    Private Enum viscositymodelEnum
+        viscModelConstant = 0
+        viscModelStokesLaw = 8
+        viscModelKozeny = 9
+        viscModelThomas = 10
+        viscModelTurian = 11
+        viscModelVand = 12
+    End Enum
 	'Collection of routines that take information from Pipe objects
 
 	Public Sub ConvertOldAFTMaterial(ByRef Material As String, ByRef MaterialSize As String, ByRef MaterialType As String)

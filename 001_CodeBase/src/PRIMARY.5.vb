@@ -1081,7 +1081,7 @@ Partial Module PRIMARY
                                 Exit For
                             End If
 
-                            If (FORMWorkspace.DiagramWS.RENVEVIAPipeDrawStyle = RENVEVIADiagram.RENVEVIAPipeDrawStyleEnum.Isometric) Then
+                            If (FORMWorkspace.DiagramWS.AFTPipeDrawStyle = AFTDiagram.AFTPipeDrawStyleEnum.Isometric) Then
                                 ReturnVal = 0         'don't activate if isometric
                             Else
                                 ReturnVal = -1

@@ -8,6 +8,25 @@ Imports System.Management
 
 Partial Module PRIMARY
 
+	''' <summary>
+	''' Primary windows as CheckToolVisible and CheckToolEnable compare them; the values are those
+	''' of PrimaryWindowEnum.
+	''' </summary>
+	Friend Enum PrimaryEnum
+		PrimaryWorkspace = PrimaryWindowEnum.WORKSPACE_WINDOW
+		PrimaryModelData = PrimaryWindowEnum.MODEL_DATA_WINDOW
+		PrimaryOutput = PrimaryWindowEnum.OUTPUT_WINDOW
+		PrimaryGraph = PrimaryWindowEnum.GRAPH_RESULTS_WINDOW
+		PrimaryVisualReport = PrimaryWindowEnum.VISUAL_REPORT_WINDOW
+	End Enum
+
+	''' <summary>
+	''' Demo options that DemoType holds; 0 is the full program.
+	''' </summary>
+	Friend Enum DemoEnum
+		DemoNone = 0
+	End Enum
+
 	Public Sub EnableMenuToolbarItemsForRenumber(ByRef EnableAction As Boolean)
 
 		' Only False turns the items back on; True leaves them as they are, so this sub never

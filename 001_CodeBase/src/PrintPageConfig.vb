@@ -3,7 +3,7 @@ Public Class PrintPageConfig
     ''' Every control writes straight into this object as it changes, so edits land here at once.
     ''' Cancel only sets DialogResult and does not undo them.
     ''' </summary>
-    Friend Property config As CodeBase.AFTPageConfig
+    Friend Property config As CodeBase.RENVEVIAPageConfig
     ''' <summary>
     ''' Gates the change handlers. While False they exit at once, so filling the controls does not
     ''' rewrite config.
@@ -310,7 +310,7 @@ Public Class PrintPageConfig
                 filnum = FreeFile()
                 FileOpen(filnum, fname, OpenMode.Input, OpenAccess.Default, OpenShare.Shared)
 
-                Call LoadHeadingData(filnum, DatabaseObj(Section.OutputOptions).GetDBSectionHeader(PrinterFiles.PrintPageConfigOC, False), line, False, False)
+                Call LoadHeadingData(filnum, DatabaseObj(1).GetDBSectionHeader(CDatabaseObject.dbFieldTypes.dbFieldPrintPageConfig, False), line, False, False)
                 ' PrintPageConfigRead runs only when LoadHeadingData reports a line above zero.
                 If line > 0 Then
                     Call PrintPageConfigRead(dataLine)
@@ -329,11 +329,11 @@ Public Class PrintPageConfig
             End Try
         End If
 
-        If ComplexityLevel >= Complexity.UserDefined Then BTN_LoadControlFormat.Visible = False : BTN_SaveControlFormat.Visible = False
+        If ComplexityLevel >= 100 Then BTN_LoadControlFormat.Visible = False : BTN_SaveControlFormat.Visible = False
     End Sub
 
     Private Sub BTN_SaveControlFormat_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTN_SaveControlFormat.Click
-        Dim dlg As New Windows.Forms.SaveFileDialog, KeepOption As AFTPageConfig
+        Dim dlg As New Windows.Forms.SaveFileDialog, KeepOption As RENVEVIAPageConfig
 
         dlg.OverwritePrompt = True
         dlg.CheckPathExists = True
@@ -360,7 +360,7 @@ Public Class PrintPageConfig
             ' The header line and section header written here are what LoadHeadingData looks for
             ' when the file is read back.
             PrintLine(filnum, AppNameVer & "PrintPageConfig")
-            PrintLine(filnum, DatabaseObj(Section.OutputOptions).GetDBSectionHeader(PrinterFiles.PrintPageConfigOC, False))
+            PrintLine(filnum, DatabaseObj(1).GetDBSectionHeader(CDatabaseObject.dbFieldTypes.dbFieldPrintPageConfig, False))
             Call Dialog.SavePrintPageConfig(filnum)
             FileClose(filnum)
 

@@ -31,14 +31,14 @@ Partial Class PrintPageConfig_Form
         Me.txtMidText = New System.Windows.Forms.TextBox()
         Me.cmdFont = New System.Windows.Forms.Button()
         Me.RenveviaPanel5 = New CodeBase.AFTPanel()
-        Me.BTNCopyFrom = New CodeBase.RENVEVIAButtonSplit()
+        Me.BTNCopyFrom = New CodeBase.AFTButtonSplit()
         Me.cmCopyFrom = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.mnuCopyFromWorkspace = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuCopyFromInput = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuCopyFromOutput = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuCopyFromVisualReport = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuCopyFromGraph = New System.Windows.Forms.ToolStripMenuItem()
-        Me.btnCopyTo = New CodeBase.RENVEVIAButtonSplit()
+        Me.btnCopyTo = New CodeBase.AFTButtonSplit()
         Me.cmCopyTo = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.mnuCopyToAll = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator1 = New System.Windows.Forms.ToolStripSeparator()
@@ -700,6 +700,6 @@ Partial Class PrintPageConfig_Form
     Friend WithEvents btnBrowseImg As System.Windows.Forms.Button
     Friend WithEvents btnRemoveImage As System.Windows.Forms.Button
     Friend WithEvents btnResetOC As System.Windows.Forms.Button
-    Friend WithEvents BTNCopyFrom As RENVEVIAButtonSplit
-    Friend WithEvents btnCopyTo As RENVEVIAButtonSplit
+    Friend WithEvents BTNCopyFrom As AFTButtonSplit
+    Friend WithEvents btnCopyTo As AFTButtonSplit
 End Class

@@ -21,7 +21,7 @@ Partial Class PrinterForm
     Public PrintHiddenObjects As Boolean
     Public PrintBackgroundPicture As Boolean
     Public PrintGrid As Boolean
-    Friend Property Diagram As RENVEVIADiagram
+    Friend Property Diagram As AFTDiagram
     Private mvarSendTo As GlobalMod.SendToEnum
     Public ExportFileName As String
     Public Property BoxPosition As String = "Title Bottom"
@@ -37,6 +37,17 @@ Partial Class PrinterForm
         None
         SingleLine
         DoubleLine
+    End Enum
+
+    ''' <summary>
+    ''' Page configuration sets in PrinterMod.PrintPageConfigs, as the settings file stores them.
+    ''' </summary>
+    Public Enum PageEnum
+        Draft = 1
+        Final = 2
+        Report = 3
+        Manual1 = 4
+        Manual2 = 5
     End Enum
 
     Public Property PrimaryWindow As Integer
@@ -218,13 +229,13 @@ Partial Class PrinterForm
         ' state before.
         Dim myEnum As Northwoods.Go.GoLayerCollectionObjectEnumerator = Me.Diagram.Document.GetEnumerator
         Do While myEnum.MoveNext
-            If TypeOf myEnum.Current Is AFTDiagramPipe Or TypeOf myEnum.Current Is RENVEVIADiagramJunction Or TypeOf myEnum.Current Is RENVEVIADiagramLabel Then
+            If TypeOf myEnum.Current Is AFTDiagramPipe Or TypeOf myEnum.Current Is RENVEVIADiagramJunction Or TypeOf myEnum.Current Is AFTDiagramLabel Then
                 Dim cselected As Boolean = False
-                If TypeOf myEnum.Current Is AFTDiagramPipe Then cselected = CType(myEnum.Current, AFTDiagramPipe).RENVEVIAPipe.Selected
+                If TypeOf myEnum.Current Is AFTDiagramPipe Then cselected = CType(myEnum.Current, AFTDiagramPipe).AFTPipe.Selected
                 If TypeOf myEnum.Current Is RENVEVIADiagramJunction Then cselected = CType(myEnum.Current, RENVEVIADiagramJunction).RENVEVIAJunction.Selected
-                If TypeOf myEnum.Current Is RENVEVIADiagramLabel Then
+                If TypeOf myEnum.Current Is AFTDiagramLabel Then
                     Try
-                        cselected = CType(myEnum.Current, RENVEVIADiagramLabel).ParentObj.RENVEVIAJunction.Selected
+                        cselected = CType(myEnum.Current, AFTDiagramLabel).ParentObj.RENVEVIAJunction.Selected
                     Catch ex As Exception
                     End Try
                 End If

@@ -395,7 +395,7 @@ Module PrinterMod
     ''' Each text line is queued as a Label in RENVEVIACustomPrintObjects. The Label carries the text
     ''' and font, and its Tag carries the newPage flag.
     ''' </summary>
-    Public Sub AddText(ByVal txt As String, ByVal fnt As System.Drawing.Font, ByVal pd As CodeBase.RENVEVIADiagram, ByVal pi As PrintInfo, ByVal newPage As Boolean)
+    Public Sub AddText(ByVal txt As String, ByVal fnt As System.Drawing.Font, ByVal pd As CodeBase.AFTDiagram, ByVal pi As PrintInfo, ByVal newPage As Boolean)
 
         Dim gt As New Label()
         ' Every line of txt after the first begins with an extra space.
@@ -405,7 +405,7 @@ Module PrinterMod
         pd.RENVEVIACustomPrintObjects.Add(gt)
 
     End Sub
-    Friend Sub SetContent(ByVal list As Dictionary(Of String, PrintInfo), ByRef pd As CodeBase.RENVEVIADiagram, ByRef curtop As Single, ByVal fnt As Font)
+    Friend Sub SetContent(ByVal list As Dictionary(Of String, PrintInfo), ByRef pd As CodeBase.AFTDiagram, ByRef curtop As Single, ByVal fnt As Font)
         For Each pi As PrintInfo In list.Values
             If pi.Selected And pi.Show Then
                 If pi.Text <> "Model Reference Information" Then
@@ -588,7 +588,7 @@ Module PrinterMod
         Select Case FORMMDI.PrimaryWindowActive
             Case GlobalMod.PrimaryWindowEnum.WORKSPACE_WINDOW
 
-                Dim pgWS As New RENVEVIADiagram
+                Dim pgWS As New AFTDiagram
 
                 FORMWorkspace.DiagramWS.RENVEVIASaveSelection()
                 ' pgWS is a separate print view. The background picture and corner objects below
@@ -666,7 +666,7 @@ Module PrinterMod
 
 
             Case GlobalMod.PrimaryWindowEnum.VISUAL_REPORT_WINDOW
-                Dim pdVR As RENVEVIADiagram
+                Dim pdVR As AFTDiagram
 
                 Try
                     If FORMVisual.DiagramVR.BackgroundImage Is Nothing Then
@@ -707,7 +707,7 @@ Module PrinterMod
                 ' With no tiled graphs, the single graph image is printed without asking for a
                 ' layout.
                 If FORMGraph.docGraphTiler.Graphs.Count = 0 Then
-                    Dim pgGR As New RENVEVIADiagram
+                    Dim pgGR As New AFTDiagram
                     Dim bit As Bitmap = FORMGraph.GraphGetImage(Imaging.ImageFormat.Png)
                     pgGR.RENVEVIACustomPrintObjects.Add(bit)
                     pgGR.RENVEVIACustomPagePrinting = True
@@ -765,7 +765,7 @@ Module PrinterMod
                         Select Case printform.OptChosen
                             Case 0
                                 'One graph.
-                                Dim pgGR As New RENVEVIADiagram
+                                Dim pgGR As New AFTDiagram
                                 Dim bit As Bitmap = FORMGraph.GraphGetImage(Imaging.ImageFormat.Png)
                                 pgGR.RENVEVIACustomPrintObjects.Add(bit)
                                 pgGR.RENVEVIACustomPagePrinting = True
@@ -778,7 +778,7 @@ Module PrinterMod
                                 PrintPageConfigs(4) = pgGR.RENVEVIAPageConfiguration.Clone
                             Case 1
                                 'Multiple graphs - on separate pages.
-                                Dim pgGR As New RENVEVIADiagram
+                                Dim pgGR As New AFTDiagram
                                 Dim tempbitmap As Bitmap
                                 Dim cntr As Integer = 0
                                 ' The main graph is added first and each tiled graph after it, one
@@ -799,7 +799,7 @@ Module PrinterMod
                                 PrintPageConfigs(4) = pgGR.RENVEVIAPageConfiguration.Clone
                             Case 2
                                 'All graphs - current positions.
-                                Dim pgGR As New RENVEVIADiagram
+                                Dim pgGR As New AFTDiagram
                                 ' This choice prints the screen capture as it is, without
                                 ' RescaleToFit.
                                 pgGR.RENVEVIACustomPrintObjects.Add(t1bitmap)
@@ -815,7 +815,7 @@ Module PrinterMod
 
             Case GlobalMod.PrimaryWindowEnum.MODEL_DATA_WINDOW
                 Dim pinput = New PrinterForm
-                Dim pdinput As New RENVEVIADiagram
+                Dim pdinput As New AFTDiagram
                 Dim fmt As PrintFormatProps = FORMInput.PrintFormat
                 Dim pi As PrintInfo
                 ' for the input form we need to do app formatting twice, 
@@ -843,7 +843,7 @@ Module PrinterMod
 
             Case GlobalMod.PrimaryWindowEnum.OUTPUT_WINDOW
                 Dim poutput = New PrinterForm
-                Dim pdoutput As New RENVEVIADiagram
+                Dim pdoutput As New AFTDiagram
                 Dim fmt1 As PrintFormatProps = FORMOutput.PrintFormat
                 Dim fmt2 As PrintFormatProps
                 Dim pi As PrintInfo
@@ -894,7 +894,7 @@ Module PrinterMod
     ''' </summary>
     Public Sub PrintText(ByVal locallist As AFTListBox)
         Dim PrintDoc As New PrinterForm
-        Dim PrintDiag As New RENVEVIADiagram
+        Dim PrintDiag As New AFTDiagram
         Dim results As String
         Dim lItem As Integer
 
@@ -966,7 +966,7 @@ Module PrinterMod
     Public Sub PrintText(ByVal localstring As String)
 
         Dim PrintDoc As New PrinterForm
-        Dim PrintDiag As New RENVEVIADiagram
+        Dim PrintDiag As New AFTDiagram
         Dim gt As New GoText()
         gt.Text = localstring
         gt.Top = 10
@@ -1130,7 +1130,7 @@ Module PrinterMod
         Cursor.Current = Cursors.WaitCursor
         Dim modelruncntr As Integer = 0
         Dim PrintDoc As New PrinterForm
-        Dim PrintDiag As New RENVEVIADiagram
+        Dim PrintDiag As New AFTDiagram
 
         Dim go As New GoImage()
         go.Image = LocalGraph.GetImage(Imaging.ImageFormat.Png)

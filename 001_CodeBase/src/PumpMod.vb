@@ -132,7 +132,7 @@ Module PUMPMod
     Function PumpCtrlState(ByRef JctIndex As Integer) As Integer
         ' 0=Not a pump, 1=NoCtrl, 2=SpecOkay, 3=Off, 4=SetPtOk, 5=Ctrl Backpressure, 6=Never Ctrl
         If EXE_Mode Then On Error Resume Next
-        If Not (JctObj(JctIndex).JctType = JunctionTypeEnum.JunctionTypePump) Then
+        If Not (JctObj(JctIndex).JctType = JunctionTypeEnum.PUMP) Then
             PumpCtrlState = 0
             Exit Function
         End If
@@ -168,7 +168,7 @@ Module PUMPMod
         Dim PumpCheckCode As Boolean
         Dim PumpCurveConsts As Single()
         If JctIndex > 0 Then ' Use data from the CJctPump object.
-            If JctObj(JctIndex).JctType <> JunctionTypeEnum.JunctionTypePump Then
+            If JctObj(JctIndex).JctType <> JunctionTypeEnum.PUMP Then
                 PumpCurveOK = True
                 Exit Function
             End If

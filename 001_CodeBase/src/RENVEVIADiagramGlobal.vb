@@ -5,7 +5,7 @@ Public Module RENVEVIADiagramGlobal
     ''' <summary>
     ''' Screen point goes to client coordinates first, then to document coordinates.
     ''' </summary>
-    Public Function TranslateDiagramPoint(ByVal x As Integer, ByVal y As Integer, ByVal GoView As RENVEVIADiagram) As PointF
+    Friend Function TranslateDiagramPoint(ByVal x As Integer, ByVal y As Integer, ByVal GoView As AFTDiagram) As PointF
         Dim p As Point
         Dim dp As PointF
         Dim dp2 As Point

@@ -8,9 +8,9 @@ Imports Northwoods.Go.Draw
 ''' </summary>
 <Serializable()> Friend Class RENVEVIADiagramJunction
     Inherits GoBasicNode
-    Implements RENVEVIADiagramObject
+    Implements AFTDiagramObject
 
-    Private mRENVEVIALabel As RENVEVIADiagramLabel
+    Private mRENVEVIALabel As AFTDiagramLabel
     Private mRENVEVIALabelAlign As RENVEVIADiagramAlign = RENVEVIADiagramAlign.TopCenter
     Private mRENVEVIALabelPadding As Integer = 4
 
@@ -18,29 +18,29 @@ Imports Northwoods.Go.Draw
     Private mRENVEVIAJunction As CJctCommon
     Private mHexLink As RENVEVIADiagramHexLink
 
-    Public Property DiagramVRLabel As RENVEVIADiagramLabel  'Junction VR WS label
-        Set(value As RENVEVIADiagramLabel)
+    Public Property DiagramVRLabel As AFTDiagramLabel  'Junction VR WS label
+        Set(value As AFTDiagramLabel)
             _DiagramVRLabel = value
         End Set
         Get
             Return _DiagramVRLabel
         End Get
     End Property
-    Private _DiagramVRLabel As RENVEVIADiagramLabel
+    Private _DiagramVRLabel As AFTDiagramLabel
 
-    Public ReadOnly Property RENVEVIAType As CodeBase.RENVEVIADiagramObjectType Implements CodeBase.RENVEVIADiagramObject.RENVEVIAType
+    Public ReadOnly Property RENVEVIAType As CodeBase.RENVEVIADiagramObjectType Implements AFTDiagramObject.RENVEVIAType
         Get
             Return RENVEVIADiagramObjectType.Junction
         End Get
     End Property
 
-    Private mRENVEVIAImage As RENVEVIADiagramImage
+    Private mRENVEVIAImage As AFTDiagramImage
 
     Public Overrides Sub DoMove(ByVal view As Northwoods.Go.GoView, ByVal origLoc As PointF, ByVal newLoc As PointF)
         MyBase.DoMove(view, origLoc, newLoc)
     End Sub
 
-    Public Property RENVEVIAJunction() As CJctCommon
+    Public Property RENVEVIAJunction() As CJctCommon Implements AFTDiagramObject.RENVEVIAJunction
         Get
             Return mRENVEVIAJunction
         End Get
@@ -49,7 +49,7 @@ Imports Northwoods.Go.Draw
         End Set
     End Property
 
-    Public Property RENVEVIAPipe() As CPipe
+    Public Property RENVEVIAPipe() As CPipe Implements AFTDiagramObject.RENVEVIAPipe
         Get
             Return New CPipe
         End Get
@@ -57,7 +57,7 @@ Imports Northwoods.Go.Draw
         End Set
     End Property
 
-    Public Property RENVEVIAJunctionType() As GlobalMod.JunctionTypeEnum
+    Public Property RENVEVIAJunctionType() As GlobalMod.JunctionTypeEnum Implements AFTDiagramObject.RENVEVIAJunctionType
         Get
             Return mRENVEVIAJunctionType
         End Get
@@ -66,25 +66,25 @@ Imports Northwoods.Go.Draw
         End Set
     End Property
 
-    Public Property RENVEVIALabel() As RENVEVIADiagramLabel
+    Public Property RENVEVIALabel() As AFTDiagramLabel Implements AFTDiagramObject.RENVEVIALabel
         Get
             Return mRENVEVIALabel
         End Get
-        Set(ByVal value As RENVEVIADiagramLabel)
+        Set(ByVal value As AFTDiagramLabel)
             mRENVEVIALabel = value
         End Set
     End Property
 
-    Public Property Image() As RENVEVIADiagramImage
+    Public Property Image() As AFTDiagramImage
         Get
             Return mRENVEVIAImage
         End Get
-        Set(ByVal value As RENVEVIADiagramImage)
+        Set(ByVal value As AFTDiagramImage)
             mRENVEVIAImage = value
         End Set
     End Property
 
-    Public Property RENVEVIALabelAlign() As RENVEVIADiagramAlign
+    Public Property RENVEVIALabelAlign() As RENVEVIADiagramAlign Implements AFTDiagramObject.RENVEVIALabelAlign
         Get
             Return mRENVEVIALabelAlign
         End Get
@@ -104,13 +104,75 @@ Imports Northwoods.Go.Draw
 
     Public Property RENVEVIAPaintSelected As Boolean
 
+    ''' <summary>
+    ''' Whether the workspace layers show the junction.
+    ''' </summary>
+    Public Property VisibleInLayer As Boolean = True
+
+    ''' <summary>
+    ''' The pipes met at the junction as "count:angle:angle...", each angle in whole degrees
+    ''' (0 to 359, counter-clockwise from the right, y up) of the pipe's first leg leaving the icon
+    ''' centre, smallest first. A junction with one pipe going straight up gives "1:90".
+    ''' </summary>
+    Public ReadOnly Property RENVEVIAPipeAnglesString As String
+        Get
+            Dim Angles As New List(Of Integer)
+            If mRENVEVIAJunction IsNot Nothing Then
+                Dim c As PointF = Image.Center
+                For i As Integer = 1 To mRENVEVIAJunction.NumberOfPipes
+                    Dim PIndex As Integer = mRENVEVIAJunction.PipeIndex(i)
+                    If PIndex <= 0 OrElse PipeObj(PIndex).GoPipe Is Nothing Then Continue For
+                    Dim Stroke As Northwoods.Go.GoStroke = PipeObj(PIndex).GoPipe.RealLink
+                    If Stroke Is Nothing OrElse Stroke.PointsCount < 2 Then Continue For
+                    Dim p0 As PointF = Stroke.GetPoint(0)
+                    Dim pn As PointF = Stroke.GetPoint(Stroke.PointsCount - 1)
+                    ' The leg that leaves this junction starts at the end nearer the icon.
+                    Dim Leg As PointF
+                    If (p0.X - c.X) ^ 2 + (p0.Y - c.Y) ^ 2 <= (pn.X - c.X) ^ 2 + (pn.Y - c.Y) ^ 2 Then
+                        Leg = Stroke.GetPoint(1)
+                    Else
+                        Leg = Stroke.GetPoint(Stroke.PointsCount - 2)
+                    End If
+                    Dim a As Double = Math.Atan2(-(Leg.Y - c.Y), Leg.X - c.X) * 180 / Math.PI
+                    If a < 0 Then a += 360
+                    Angles.Add(CInt(Math.Round(a)) Mod 360)
+                Next
+            End If
+            Angles.Sort()
+            Dim s As String = Angles.Count.ToString
+            For Each a As Integer In Angles
+                s &= ":" & a.ToString
+            Next
+            Return s
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' The visual report's colour-map look of this object.
+    ''' </summary>
+    Public Property ColorMapColor As Color = Color.DarkGray Implements AFTDiagramObject.ColorMapColor
+    Public Property ColorMapDashStyle As Drawing2D.DashStyle = Drawing2D.DashStyle.Solid Implements AFTDiagramObject.ColorMapDashStyle
+    Public Property ColorMapLineThickness As Integer = 3 Implements AFTDiagramObject.ColorMapLineThickness
+
+    ''' <summary>
+    ''' The caption's text.
+    ''' </summary>
+    Public Overrides Property Text As String Implements AFTDiagramObject.Text
+        Get
+            Return If(mRENVEVIALabel Is Nothing, "", mRENVEVIALabel.Text)
+        End Get
+        Set(value As String)
+            If mRENVEVIALabel IsNot Nothing Then mRENVEVIALabel.Text = value
+        End Set
+    End Property
+
     Public Sub New()
         MyBase.New()
 
         ' JunctionIconSize is a percentage of 32 units: 150 gives 48.
         Dim aImageSize As Single = COMPDATA.WorkspacePref.JunctionIconSize / 100 * 32
 
-        mRENVEVIAImage = New RENVEVIADiagramImage(Me)
+        mRENVEVIAImage = New AFTDiagramImage(Me)
         mRENVEVIAImage.Image = My.Resources.z1010
         mRENVEVIAImage.Size = New SizeF(aImageSize, aImageSize)
         mRENVEVIAImage.ResizesRealtime = False
@@ -126,7 +188,7 @@ Imports Northwoods.Go.Draw
         mRENVEVIAImage.Left = -aImageSize / 2
 
         'Label
-        mRENVEVIALabel = New RENVEVIADiagramLabel(Me)
+        mRENVEVIALabel = New AFTDiagramLabel(Me)
         mRENVEVIALabel.Height = 16
         mRENVEVIALabel.Width = 5
         mRENVEVIALabel.AutoRescales = False
@@ -223,8 +285,8 @@ Imports Northwoods.Go.Draw
                 Else
                     ' Only a note anchored to a junction, whose tag resolves back to this very
                     ' junction, is carried along; a note anchored elsewhere stays put.
-                    If Me.RENVEVIAAnchoredAnnotation.RENVEVIAAnnotation.AnchorObjTag > 0 And Me.RENVEVIAAnchoredAnnotation.RENVEVIAAnnotation.AnchorType = mdlEnum.AnchorType.Junction Then
-                        If JctObj(JctIndexFromTag(Me.RENVEVIAAnchoredAnnotation.RENVEVIAAnnotation.AnchorObjTag)).GoJunction Is Me Then
+                    If Me.RENVEVIAAnchoredAnnotation.AFTAnnotation.AnchorObjTag > 0 And Me.RENVEVIAAnchoredAnnotation.AFTAnnotation.AnchorType = mdlEnum.AnchorType.Junction Then
+                        If JctObj(JctIndexFromTag(Me.RENVEVIAAnchoredAnnotation.AFTAnnotation.AnchorObjTag)).GoJunction Is Me Then
                             If FORMWorkspace.DiagramWS.Selection.Contains(Me.RENVEVIAAnchoredAnnotation) Then
                                 'Do not move it; it's selected and has already been moved
                             Else
@@ -267,7 +329,7 @@ Imports Northwoods.Go.Draw
         MyBase.Changed(subhint, oldI, oldVal, oldRect, newI, newVal, newRect)
     End Sub
 
-    Public Sub SetProperties(g As Graphics, view As Northwoods.Go.GoView)
+    Public Sub SetProperties(g As System.Drawing.Graphics, view As Northwoods.Go.GoView)
     End Sub
 
     ''' <summary>
@@ -284,7 +346,7 @@ Imports Northwoods.Go.Draw
         End Try
     End Sub
 
-    Public Overrides Sub Paint(ByVal g As Graphics, ByVal view As Northwoods.Go.GoView)
+    Public Overrides Sub Paint(ByVal g As System.Drawing.Graphics, ByVal view As Northwoods.Go.GoView)
         Try
 
             Dim aIsSelected As Boolean = False
@@ -429,7 +491,7 @@ Imports Northwoods.Go.Draw
     ''' -28, bY = 28. TopCenter puts the caption at (0,-28), 4 units clear of the icon top. CInt
     ''' rounds each value to an integer.
     ''' </summary>
-    Public Sub RENVEVIAAlignLabel(ByVal alignment As RENVEVIADiagramAlign)
+    Public Sub RENVEVIAAlignLabel(ByVal alignment As RENVEVIADiagramAlign) Implements AFTDiagramObject.RENVEVIAAlignLabel
 
         Dim cX As Integer
         Dim cY As Integer
@@ -503,7 +565,7 @@ Imports Northwoods.Go.Draw
     ''' The icon centre, not Location, is snapped. For example, centre (103,47) snapping to (100,50)
     ''' gives delta (3,-3), so Location moves by (-3,+3).
     ''' </summary>
-    Public Sub RENVEVIASnapToGrid(ByVal View As RENVEVIADiagram)
+    Public Sub RENVEVIASnapToGrid(ByVal View As AFTDiagram) Implements AFTDiagramObject.AFTSnapToGrid
         Dim newPoint As PointF = Nothing
         Dim deltaX As Single
         Dim deltaY As Single

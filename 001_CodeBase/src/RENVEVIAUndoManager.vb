@@ -33,11 +33,11 @@ Imports Northwoods.Go
             ' annotations are matched only to be skipped.
             For Each obj As GoObject In alledits.Values
                 Select Case True
-                    Case TypeOf obj Is RENVEVIAView_Annotation
-                    Case TypeOf obj Is RENVEVIAView_Junction
-                        CType(obj, RENVEVIAView_Junction).RENVEVIAJunction.SetConnectedPipes(True, False)
-                    Case TypeOf obj Is RENVEVIAView_Pipe
-                        CType(obj, RENVEVIAView_Pipe).RENVEVIAPipe.SetConnectedJcts(True, False)
+                    Case TypeOf obj Is AFTDiagramAnnotation
+                    Case TypeOf obj Is RENVEVIADiagramJunction
+                        CType(obj, RENVEVIADiagramJunction).RENVEVIAJunction.SetConnectedPipes(True, False)
+                    Case TypeOf obj Is AFTDiagramPipe
+                        CType(obj, AFTDiagramPipe).AFTPipe.SetConnectedJcts(True, False)
                 End Select
             Next
         End If

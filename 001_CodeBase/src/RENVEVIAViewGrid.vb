@@ -19,20 +19,20 @@ Imports Northwoods.Go.Draw
         ' Text, rectangles, annotation lines and annotations never snap.
         If TypeOf obj Is GoText Then Return False
         If TypeOf obj Is GoRectangle Then Return False
-        If TypeOf obj Is RENVEVIADiagramAnnotationLine Then Return False
-        If TypeOf obj Is RENVEVIAView_Annotation Then Return False
+        If TypeOf obj Is AFTDiagramAnnotationLine Then Return False
+        If TypeOf obj Is AFTDiagramAnnotation Then Return False
 
         If Not obj Is Nothing Then
-            If TypeOf obj Is RENVEVIADiagramPipeRealLink Then
-                ' A pipe link's parent is cast to RENVEVIAView_Pipe, so it must be one; a pipe
+            If TypeOf obj Is AFTDiagramPipeRealLink Then
+                ' A pipe link's parent is cast to AFTDiagramPipe, so it must be one; a pipe
                 ' marked NoSnap turns off snapping for its link.
-                Dim p_apv As RENVEVIAView_Pipe = CType(CType(obj, RENVEVIADiagramPipeRealLink).Parent, RENVEVIAView_Pipe)
+                Dim p_apv As AFTDiagramPipe = CType(CType(obj, AFTDiagramPipeRealLink).Parent, AFTDiagramPipe)
 
-                If p_apv.RENVEVIAPipe Is Nothing Then
+                If p_apv.AFTPipe Is Nothing Then
 
                 Else
 
-                    If p_apv.RENVEVIAPipe.NoSnap Then Return False
+                    If p_apv.AFTPipe.NoSnap Then Return False
                 End If
             End If
         End If
@@ -52,9 +52,9 @@ Imports Northwoods.Go.Draw
     Friend Property ISOStartLine As Integer
 
     Public Overrides Function SnapPoint(p As System.Drawing.PointF, obj As Northwoods.Go.GoObject, view As Northwoods.Go.GoView) As System.Drawing.PointF
-        ' The view must be an RENVEVIADiagram. In isometric mode obj is ignored and the point goes
+        ' The view must be an AFTDiagram. In isometric mode obj is ignored and the point goes
         ' to the nearest iso intersection.
-        If CType(view, RENVEVIADiagram).RENVEVIAPipeDrawStyle = RENVEVIADiagram.RENVEVIAPipeDrawStyleEnum.Isometric Then
+        If CType(view, AFTDiagram).AFTPipeDrawStyle = AFTDiagram.AFTPipeDrawStyleEnum.Isometric Then
             Return GetIsoGridPoint(p)
         Else
             Return MyBase.SnapPoint(p, obj, view)
@@ -134,11 +134,11 @@ Imports Northwoods.Go.Draw
             ' HORZandVERT adds every intersection along the shared line, not just the two ends.
             If HORZandVERT Then
                 If LineBD1 < LineBD2 Then
-                    For b1 = LineBD1 To LineBD2
+                    For b1 As Integer = LineBD1 To LineBD2
                         ListAdd(GetIntersect(SideA_Points(LineAC1), sideC_points(LineAC1), sideB_points(b1), sideD_points(b1)), plist)
                     Next
                 Else
-                    For b1 = LineBD2 To LineBD1
+                    For b1 As Integer = LineBD2 To LineBD1
                         ListAdd(GetIntersect(SideA_Points(LineAC1), sideC_points(LineAC1), sideB_points(b1), sideD_points(b1)), plist)
                     Next
                 End If
@@ -152,11 +152,11 @@ Imports Northwoods.Go.Draw
         If LineBD1 = LineBD2 Then
             If HORZandVERT Then
                 If LineAC1 < LineAC2 Then
-                    For b1 = LineAC1 To LineAC2
+                    For b1 As Integer = LineAC1 To LineAC2
                         ListAdd(GetIntersect(SideA_Points(b1), sideC_points(b1), sideB_points(LineBD1), sideD_points(LineBD1)), plist)
                     Next
                 Else
-                    For b1 = LineAC2 To LineAC1
+                    For b1 As Integer = LineAC2 To LineAC1
                         ListAdd(GetIntersect(SideA_Points(b1), sideC_points(b1), sideB_points(LineBD1), sideD_points(LineBD1)), plist)
                     Next
                 End If
@@ -169,11 +169,11 @@ Imports Northwoods.Go.Draw
         If PtA.X = PtB.X Then
             If HORZandVERT Then
                 If LineAC1 < LineAC2 Then
-                    For b1 = LineAC1 To LineAC2
+                    For b1 As Integer = LineAC1 To LineAC2
                         ListAdd(GetIntersect(New PointF(PtA.X, 0), New PointF(PtA.X, 10000), SideA_Points(b1), sideC_points(b1)), plist)
                     Next
                 Else
-                    For b1 = LineAC2 To LineAC1
+                    For b1 As Integer = LineAC2 To LineAC1
                         ListAdd(GetIntersect(New PointF(PtA.X, 0), New PointF(PtA.X, 10000), SideA_Points(b1), sideC_points(b1)), plist)
                     Next
                 End If
@@ -286,8 +286,8 @@ Imports Northwoods.Go.Draw
 
     End Sub
     Friend Sub InitializeIsoGridPoints()
-        Dim diagViewGrid As RENVEVIAViewGrid = CType(View, RENVEVIADiagram).ViewGrid
-        Dim spacing As Integer = CType(View, RENVEVIADiagram).GridCellSize.Width
+        Dim diagViewGrid As RENVEVIAViewGrid = CType(View, AFTDiagram).ViewGrid
+        Dim spacing As Integer = CType(View, AFTDiagram).GridCellSize.Width
         Dim cornerA As New Point(-20000, 10000)
         Dim cornerB As New Point(20000, 30000)
         Dim cornerC As New Point(20000, -10000)
@@ -309,8 +309,8 @@ Imports Northwoods.Go.Draw
     Protected Overrides Sub DrawGridLines(g As System.Drawing.Graphics, view As Northwoods.Go.GoView, clipRect As System.Drawing.RectangleF)
 
         ' The style is read from MyBase.View, but the colours come from the view argument.
-        If CType(MyBase.View, RENVEVIADiagram).RENVEVIAPipeDrawStyle = RENVEVIADiagram.RENVEVIAPipeDrawStyleEnum.Isometric Then
-            DrawIsoGrid(g, CType(view, RENVEVIADiagram).GridLineColor, CType(view, RENVEVIADiagram).GridLineDashStyle)
+        If CType(MyBase.View, AFTDiagram).AFTPipeDrawStyle = AFTDiagram.AFTPipeDrawStyleEnum.Isometric Then
+            DrawIsoGrid(g, CType(view, AFTDiagram).GridLineColor, CType(view, AFTDiagram).GridLineDashStyle)
         Else
             MyBase.DrawGridLines(g, view, clipRect)
         End If
@@ -420,7 +420,7 @@ Imports Northwoods.Go.Draw
         pta = GetIntersect(SideA_Points(1), sideC_points(1), sideB_points(2), sideD_points(2))
         ptb = GetIntersect(SideA_Points(2), sideC_points(2), sideB_points(3), sideD_points(3))
 
-        mRENVEVIAIsometricSnapRightDistance = RENVEVIAView_Routines.Distance(pta, ptb)
+        mRENVEVIAIsometricSnapRightDistance = RENVEVIADiagramGlobal.Distance(pta, ptb)
     End Sub
 
     Friend ReadOnly Property RENVEVIAIsometricSnapRightDistance As Single

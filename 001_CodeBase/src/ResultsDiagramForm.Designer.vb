@@ -97,7 +97,7 @@ Partial Class ResultsDiagramForm
         '
         'GoView1
         '
-        Me.GoView1.AFTLastSelection = Nothing
+        Me.GoView1.RENVEVIALastSelection = Nothing
         Me.GoView1.AFTPipeDrawStyle = CodeBase.AFTDiagram.AFTPipeDrawStyleEnum.line
         Me.GoView1.AllowCopy = False
         Me.GoView1.AllowDragOut = False

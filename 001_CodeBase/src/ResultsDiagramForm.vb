@@ -1401,9 +1401,9 @@ Public Class ResultsDiagramForm
             TempDiag.Document = GoView1.Document.Copy 'copy the diagram
             TempDiag.Margin = New Padding(10)
             'use the same page config as first page in output form
-            TempDiag.AFTPageConfiguration = PrintPageConfigs(1).Clone
-            TempDiag.AFTPageConfiguration.ExportAs = ExportEnum.none
-            TempDiag.AFTPageConfiguration.Scaling = 120
+            TempDiag.RENVEVIAPageConfiguration = PrintPageConfigs(1).Clone
+            TempDiag.RENVEVIAPageConfiguration.ExportAs = ExportEnum.none
+            TempDiag.RENVEVIAPageConfiguration.Scaling = 120
             TempDiag.RescaleToFit()
             ' PrintScale takes the scale that RescaleToFit just chose.
             TempDiag.PrintScale = TempDiag.DocScale

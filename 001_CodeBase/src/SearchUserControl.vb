@@ -336,9 +336,9 @@ Public Class SearchUserControl
         If FORMWorkspace.DiagramWS.Selection.Count = 1 Then
             Dim iter As GoCollectionEnumerator = FORMWorkspace.DiagramWS.Selection.GetEnumerator
             iter.MoveNext()
-            FORMWorkspace.DiagramWS.RENVEVIASetCenter(RENVEVIADiagram.RENVEVIASetCenterEnum.Point, iter.Current.Location())
+            FORMWorkspace.DiagramWS.RENVEVIASetCenter(AFTDiagram.RENVEVIASetCenterEnum.Point, iter.Current.Location())
         Else
-            FORMWorkspace.DiagramWS.RENVEVIASetCenter(RENVEVIADiagram.RENVEVIASetCenterEnum.Point, New PointF(0, 0))
+            FORMWorkspace.DiagramWS.RENVEVIASetCenter(AFTDiagram.RENVEVIASetCenterEnum.Point, New PointF(0, 0))
         End If
     End Sub
 

@@ -482,7 +482,7 @@ Public Class SizingCandidateSetsUC
 
         'Now set up the grid......
         With GRD_SetApplication
-            .InitRENVEVIAGrid(Me.Name, True)
+            .InitAFTGrid(Me.Name, True)
             'Set up the grid
             .Visible = False
             .FixedCols = 1

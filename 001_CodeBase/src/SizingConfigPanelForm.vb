@@ -53,7 +53,7 @@ Public Class SizingConfigPanelForm
     ' Captions may contain line breaks. They are replaced with spaces so the group title stays on
     ' one line.
     Dim selectedButtonName As String = PNL_SizingButtonPanel.Buttons(CInt(CType(e.Button, DevExpress.XtraEditors.ButtonPanel.IBaseButton).Properties.Tag)).Properties.Caption
-    selectedButtonName = Replace(selectedButtonName, vbCrLf, " ")
+    selectedButtonName = Strings.Replace(selectedButtonName, vbCrLf, " ")
     ' The designer sets ShowCaption on Panel1, so this text appears as the title of the step.
     CType(Me.SplitContainerControl1.Panel1, DevExpress.XtraEditors.GroupControl).Text = selectedButtonName
 

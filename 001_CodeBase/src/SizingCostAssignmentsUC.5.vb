@@ -42,7 +42,7 @@ Partial Public Class SizingCostAssignmentsUC
             .OutlineBar = C1.Win.C1FlexGrid.Classic.OutlineBarSettings.flexOutlineBarSimple
             .OutlineCol = 0
 
-            .InitRENVEVIAGrid(Me.Name, True)
+            .InitAFTGrid(Me.Name, True)
             .FixedRows = 2
 
             ' Both header rows of this column get the same text, so with free merging they join

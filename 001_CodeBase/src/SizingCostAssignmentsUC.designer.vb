@@ -43,7 +43,7 @@ Partial Class SizingCostAssignmentsUC
         Me.Panel3 = New System.Windows.Forms.Panel
         Me.Panel4 = New System.Windows.Forms.Panel
         Me.Panel1 = New CodeBase.AFTPanel
-        Me.GRD_SizeCostAssignments = New CodeBase.AFTGrid
+        Me.GRD_SizeCostAssignments = New CodeBase.RENVEVIAGrid
         Me.FRM_CostAssignmentButtons = New CodeBase.AFTPanel
         Me.FRM_ButtonHolder = New CodeBase.AFTPanel
         Me.PIC_MoveSelected = New System.Windows.Forms.PictureBox

@@ -10,8 +10,8 @@ Partial Friend Class SizingCostDatabase_UC
    Private CostDBs As List(Of String)
    Private EnergyDBs As List(Of String)
    Friend MinimizeModifyGrid As Boolean
-   Public WithEvents GRD_DBAssignments As AFTGrid
-   Public WithEvents GRD_DBModify As AFTGrid
+   Public WithEvents GRD_DBAssignments As RENVEVIAGrid
+   Public WithEvents GRD_DBModify As RENVEVIAGrid
 
 #Region "Form loading and initialization"
 

@@ -23,8 +23,8 @@ Partial Class SizingCostDatabase_UC
     Private MouseX_Mod As Integer
     Private MouseY_Mod As Integer
 
-    Friend WithEvents PNL_AssignDB As AFTPanelXpand
-    Friend WithEvents PNL_ModifyDB As AFTPanelXpand
+    Friend WithEvents PNL_AssignDB As RENVEVIAPanelXpand
+    Friend WithEvents PNL_ModifyDB As RENVEVIAPanelXpand
     Friend WithEvents SPL As Splitter
     Friend WithEvents BTN_DurationUnits As Button
     Friend WithEvents TT_DisableInfo As ToolTip
@@ -485,7 +485,7 @@ Partial Class SizingCostDatabase_UC
 
 #Region "Panel Sizing"
 
-    Private Sub PNL_ModifyDB_PanelContracted(p As AFTPanelXpand)
+    Private Sub PNL_ModifyDB_PanelContracted(p As RENVEVIAPanelXpand)
         ' pnlClickFlag is True only for the span of this re-docking and splitter move.
         pnlClickFlag = True
         ' The panel is docked to the top when contracted and to Fill when expanded, so an expanded
@@ -499,7 +499,7 @@ Partial Class SizingCostDatabase_UC
         pnlClickFlag = False
     End Sub
 
-    Private Sub PNL_ModifyDB_PanelExpanded(p As AFTPanelXpand)
+    Private Sub PNL_ModifyDB_PanelExpanded(p As RENVEVIAPanelXpand)
         pnlClickFlag = True
         PNL_ModifyDB.Dock = DockStyle.Fill
         If PNL_AssignDB.IsExpanded Then

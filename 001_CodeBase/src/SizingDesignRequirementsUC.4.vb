@@ -432,7 +432,7 @@ Partial Public Class SizingDesignRequirementsUC
         PNL_AssignDR.Visible = False
 
         With GRD_DesignRequirements
-            .InitRENVEVIAGrid(Me.Name, True)
+            .InitAFTGrid(Me.Name, True)
             .Visible = False
             .Clear()
             ' Rows are reset to 0 and the header is added through AddItem, so its cell data

@@ -43,8 +43,8 @@ Partial Public Class SizingDesignRequirementsUC
     Friend WithEvents TAB_ControlValves As System.Windows.Forms.TabPage
     Friend WithEvents TAB_GeneralJunctions As System.Windows.Forms.TabPage
     Friend WithEvents CMB_DesignReqEditor As System.Windows.Forms.ComboBox
-    Friend WithEvents PNL_DefineDR As AFTPanelXpand
-    Friend WithEvents PNL_AssignDR As AFTPanelXpand
+    Friend WithEvents PNL_DefineDR As RENVEVIAPanelXpand
+    Friend WithEvents PNL_AssignDR As RENVEVIAPanelXpand
     Friend WithEvents PNL_DR As System.Windows.Forms.Panel
     Friend WithEvents SPL_DR As System.Windows.Forms.Splitter
     Friend WithEvents FRM_DefineDR_Buttons As AFTPanel

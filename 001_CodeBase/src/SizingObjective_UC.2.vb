@@ -42,7 +42,7 @@ Partial Friend Class SizingObjective_UC
     Friend WithEvents FRM_CostSettings As System.Windows.Forms.GroupBox
     Public WithEvents CHK_AlwaysWarn As System.Windows.Forms.CheckBox
     Friend WithEvents LSB_CostProfiles As System.Windows.Forms.ListBox
-    Public WithEvents GRD_CostTypes As CodeBase.AFTGrid
+    Public WithEvents GRD_CostTypes As CodeBase.RENVEVIAGrid
     Friend WithEvents OPT_NoSizing As System.Windows.Forms.RadioButton
     Friend WithEvents OPT_CostReport As System.Windows.Forms.RadioButton
     Friend WithEvents OPT_Size As System.Windows.Forms.RadioButton

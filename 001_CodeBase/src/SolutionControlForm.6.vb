@@ -21,7 +21,7 @@ Partial Friend Class SolutionControlForm
 
         Dim RowIndex As Integer
 
-        Dim GridName As AFTGrid
+        Dim GridName As RENVEVIAGrid
 
         GridName = GRD_AdvancedParams
         With GridName
@@ -220,7 +220,7 @@ Partial Friend Class SolutionControlForm
         '            to the default values.
         '---------------------------------------------------------------------------------------
 
-        Dim GridName As AFTGrid
+        Dim GridName As RENVEVIAGrid
 
         Dim tempAdvancedEnum As grdAdvancedEnum
         Dim RowIndex As Integer
@@ -305,7 +305,7 @@ Partial Friend Class SolutionControlForm
         ' Purpose   : Save the changes to the grid.
         '---------------------------------------------------------------------------------------
 
-        Dim GRD_Adv As AFTGrid
+        Dim GRD_Adv As RENVEVIAGrid
         Dim tempAdvancedEnum As grdAdvancedEnum
 
         GRD_Adv = GRD_AdvancedParams
@@ -367,7 +367,7 @@ Partial Friend Class SolutionControlForm
         ' Purpose   : Handles the before edit code for the various grid cells.
         '---------------------------------------------------------------------------------------
 
-        Dim GRD_Adv As AFTGrid
+        Dim GRD_Adv As RENVEVIAGrid
         Dim tempAdvancedEnum As grdAdvancedEnum
 
         ' The title row and the parameter names in column 0 are never editable.
@@ -419,7 +419,7 @@ Partial Friend Class SolutionControlForm
 
         Dim LintLen As Integer
         Dim Warning As String
-        Dim GRD_Adv As AFTGrid
+        Dim GRD_Adv As RENVEVIAGrid
         Dim tempAdvancedEnum As grdAdvancedEnum
         Dim TmpSng As Single
 

@@ -310,11 +310,11 @@ Partial Friend Class SprayForm
 				.ClearAllTransientData(TransientNumber, False)
 				Select Case TransientNumber
 					Case 0
-                        .RawData(TransientNumber).TransferDataFromGrid(GRD_TransientData_FirstTransient, 1, 1, 1, 0)
+                        .TransientData(TransientNumber).TransferDataFromGrid(GRD_TransientData_FirstTransient, 1, 1, 1, 0)
                         .RepeatTransient(TransientNumber) = CBool(CHK_RepeatTransient_FirstTransient.CheckState)
 
 					Case 1
-                        .RawData(TransientNumber).TransferDataFromGrid(GRD_TransientData_SecondTransient, 1, 1, 1, 0)
+                        .TransientData(TransientNumber).TransferDataFromGrid(GRD_TransientData_SecondTransient, 1, 1, 1, 0)
                         .RepeatTransient(TransientNumber) = CBool(CHK_RepeatTransient_SecondTransient.CheckState)
 				End Select
 			Next TransientNumber
@@ -330,15 +330,15 @@ Partial Friend Class SprayForm
 					Else
 						STR = CMB_FlowAreaUnits.Text
 					End If
-					.RawData(0).YUnits(1) = STR
-					.RawData(1).YUnits(1) = STR
+					.TransientData(0).YUnits(1) = STR
+					.TransientData(1).YUnits(1) = STR
 				Else
-					.RawData(0).YUnits(1) = "None"
-					.RawData(1).YUnits(1) = "None"
+					.TransientData(0).YUnits(1) = "None"
+					.TransientData(1).YUnits(1) = "None"
 				End If
 			Else
-				.RawData(0).YUnits(1) = "Percent"
-				.RawData(1).YUnits(1) = "Percent"
+				.TransientData(0).YUnits(1) = "Percent"
+				.TransientData(1).YUnits(1) = "Percent"
 			End If
 			For TransientNumber = 0 To 1
 				Select Case TransientNumber
@@ -403,7 +403,7 @@ Partial Friend Class SprayForm
 				Case specwinUsageEnum.specwinUsageGlobalEdit
 				Case Else
 					If .TransientSpecialCondition > 0 Then
-						If .RawData(0).NumDataPoints = 0 And .RawData(1).NumDataPoints = 0 Then
+						If .TransientData(0).NumDataPoints = 0 And .TransientData(1).NumDataPoints = 0 Then
 							.TransientSpecialCondition = 0
 						End If
 					End If

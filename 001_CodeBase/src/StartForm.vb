@@ -861,7 +861,7 @@ BMP_Prob:
         'get current folder for notes file
         ProjectDir = CurDir()
 
-        OptRENVEVIAFileName = "opt_renvevia.txt"
+        OptAFTFileName = "opt_renvevia.txt"
         OptVRDFileName = "opt_vrd.txt"
 
 

@@ -125,17 +125,17 @@ Partial Public Class StartupControl
 
    Private Sub FillTempUnits()
       Dim Idx, I As Integer
-      Dim UF As CUnitFamily = UNITS.UnitFamily(ftypeTemperature)
+      Dim UF As CUnitFamily = UNITS.UnitFamily(TEMPERATURE_UNITS)
 
       CMB_TemperatureUnits.BindStart()
       If OPT_UnitSystem_US.Checked Then 'english only
          ' Units are numbered from 1, and each entry keeps that family index as its value.
          For I = 1 To UF.NumUnits
-            If UF.UnitType(I).UnitSystem = unitsystemEnglish Then CMB_TemperatureUnits.AFTListAdd(UF.UnitType(I).Name, I)
+            If UF.UnitType(I).UnitSystem = UNITS.unitsystemEnum.unitsystemEnglish Then CMB_TemperatureUnits.AFTListAdd(UF.UnitType(I).Name, I)
          Next I
       ElseIf OPT_UnitSystem_Metric.Checked Then 'SI only
          For I = 1 To UF.NumUnits
-            If UF.UnitType(I).UnitSystem = unitsystemSI Then CMB_TemperatureUnits.AFTListAdd(UF.UnitType(I).Name, I)
+            If UF.UnitType(I).UnitSystem = UNITS.unitsystemEnum.unitsystemSI Then CMB_TemperatureUnits.AFTListAdd(UF.UnitType(I).Name, I)
          Next I
       ElseIf OPT_UnitSystem_BothUS.Checked Or OPT_UnitSystem_BothMetric.Checked Then 'Both
          For I = 1 To UF.NumUnits
@@ -146,9 +146,9 @@ Partial Public Class StartupControl
       ' Metric and Both-Metric fall to the SI default. If the default unit is not in the list, the
       ' first entry is used; an empty list leaves the selection untouched.
       If OPT_UnitSystem_US.Checked Or OPT_UnitSystem_BothUS.Checked Then
-         Idx = CMB_TemperatureUnits.AFTListGetIndex(UF(unitsystemEnglish))
+         Idx = CMB_TemperatureUnits.AFTListGetIndex(UF(UNITS.unitsystemEnum.unitsystemEnglish))
       Else
-         Idx = CMB_TemperatureUnits.AFTListGetIndex(UF(unitsystemSI))
+         Idx = CMB_TemperatureUnits.AFTListGetIndex(UF(UNITS.unitsystemEnum.unitsystemSI))
       End If
       If Idx >= 0 Then
          CMB_TemperatureUnits.SelectedItem = CMB_TemperatureUnits.AFTList(Idx)
@@ -219,11 +219,11 @@ Partial Public Class StartupControl
       ' so any other value leaves the designer's option checked.
       Call Read_INI_UnitPref(0)
       Select Case ParameterData.UnitSystem
-         Case unitsystemEnglish
+         Case UNITS.unitsystemEnum.unitsystemEnglish
             OPT_UnitSystem_US.Checked = True
-         Case unitsystemSI
+         Case UNITS.unitsystemEnum.unitsystemSI
             OPT_UnitSystem_Metric.Checked = True
-         Case unitsystemBoth
+         Case UNITS.unitsystemEnum.unitsystemBoth
             If ParameterData.SIDefault Then
                OPT_UnitSystem_BothMetric.Checked = True
             Else

@@ -175,6 +175,25 @@ Partial Class StartupControl
 	End Sub
 
 	''' <summary>
+	''' FastTrackFlags.UnitType: the unit system (the values of UNITS.unitsystemEnum).
+	''' </summary>
+	Public Enum FastTrackUnitType As Integer
+		UnitsBoth = UNITS.unitsystemEnum.unitsystemBoth
+		UnitsUS = UNITS.unitsystemEnum.unitsystemEnglish
+		UnitsMetric = UNITS.unitsystemEnum.unitsystemSI
+	End Enum
+
+	''' <summary>
+	''' FastTrackFlags.WorkingFluidOption: no fluid, a fluid by name, or a recent fluid by its
+	''' position in the list (StartForm reads 1 and 2).
+	''' </summary>
+	Public Enum FastTrackFluid As Integer
+		NoFluid = 0
+		WaterFluid = 1
+		RecentFluid = 2
+	End Enum
+
+	''' <summary>
 	''' Has one Use flag for each optional module box on this form, plus the unit, fluid,
 	''' temperature and heat transfer choices.
 	''' </summary>

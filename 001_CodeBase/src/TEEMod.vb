@@ -860,4 +860,18 @@ Module TEEMod
 
   End Function
 
+    ''' <summary>
+    ''' Interpolates between the four corners of one table cell: first along X at Y1 and at Y2,
+    ''' then along Y between the two. Z11 is the value at (X1, Y1), Z12 at (X1, Y2), Z21 at (X2, Y1)
+    ''' and Z22 at (X2, Y2). A point outside the cell extrapolates.
+    ''' </summary>
+    Private Function InterpolateY_2D(ByVal X As Single, ByVal Y As Single, ByVal X1 As Single, ByVal X2 As Single, ByVal Y1 As Single, ByVal Y2 As Single, ByVal Z11 As Single, ByVal Z12 As Single, ByVal Z21 As Single, ByVal Z22 As Single) As Single
+        Dim ZAtY1 As Single
+        Dim ZAtY2 As Single
+
+        ZAtY1 = Interpolate_Y(X, X1, X2, Z11, Z21)
+        ZAtY2 = Interpolate_Y(X, X1, X2, Z12, Z22)
+        InterpolateY_2D = Interpolate_Y(Y, Y1, Y2, ZAtY1, ZAtY2)
+    End Function
+
 End Module

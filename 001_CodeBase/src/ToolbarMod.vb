@@ -17,7 +17,7 @@ Module ToolbarMod
             ' Toolbox slots whose junction type is unavailable in the current edition are left
             ' untouched.
             If IsJctTypeValidForApp(i) Then
-                With FORMWorkspace.IMG_Toolbox.Item(i)
+                With FORMWorkspace.IMG_Toolbox(i)
                 End With
             End If
         Next i

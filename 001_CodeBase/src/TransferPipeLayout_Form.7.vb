@@ -146,7 +146,7 @@ Partial Friend Class TransferPipeLayout_Form
 			ReDim Preserve PipeObj(MaxPipeIndex)
 			PipeObj(pipeindex) = New CPipe
 			PipeObj(pipeindex).PipeIndex = MaxPipeIndex
-			PipeObj(pipeindex).GoPipe.RENVEVIAPipe = PipeObj(MaxPipeIndex)
+			PipeObj(pipeindex).GoPipe.AFTPipe = PipeObj(MaxPipeIndex)
 			FORMWorkspace.DiagramWS.AllowSelect = False
 			PipeObj(pipeindex).ScenarioName = ScenarioMgr.CurrentPathName
 			If pobj.PropDiameterUnits <> "" Then

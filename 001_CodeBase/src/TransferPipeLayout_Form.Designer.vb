@@ -62,7 +62,7 @@ Partial Class TransferPipeLayout_Form
         Me.btn_CaesarProperties = New System.Windows.Forms.Button()
         Me.Panel6 = New System.Windows.Forms.Panel()
         Me.chkShowIgnored = New System.Windows.Forms.CheckBox()
-        Me.RenveviaButtonSplit1 = New CodeBase.RENVEVIAButtonSplit()
+        Me.RenveviaButtonSplit1 = New CodeBase.AFTButtonSplit()
         Me.pnlTop = New System.Windows.Forms.Panel()
         Me.lstFiles = New System.Windows.Forms.ListBox()
         Me.Panel3 = New System.Windows.Forms.Panel()

@@ -12,7 +12,7 @@ Partial Friend Class TransferPipeLayout_Form
     'Required by the Windows Form Designer
     Private components As System.ComponentModel.IContainer
 
-    Friend WithEvents RenveviaButtonSplit1 As RENVEVIAButtonSplit
+    Friend WithEvents RenveviaButtonSplit1 As AFTButtonSplit
     Friend WithEvents lblSmallestPipeDiameterUnits As System.Windows.Forms.Label
     Friend WithEvents txtSmallestPipeDiameter As System.Windows.Forms.TextBox
     Friend WithEvents lblSmallestPipeDiameter As System.Windows.Forms.Label

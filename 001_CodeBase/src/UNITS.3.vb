@@ -7,7 +7,6 @@ Partial Module UNITS
 
 #Region "Global Variable and Constant Definitions"
 
-    Private Const KGPD_TO_LBMPS As Double = 2.551646990740741E-05
 
 #End Region
 

@@ -2,7 +2,6 @@ Option Compare Text
 
 Partial Module UNITS
 
-    Private Const KGPD_TO_LBMPS = 2.551646990740741E-05
 
     ''' <summary>
     ''' Returns the factor a density in the named units is multiplied by to give lbm/ft3, e.g. 1.2

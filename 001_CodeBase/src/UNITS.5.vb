@@ -4,6 +4,21 @@ Option Explicit On
 Imports VB = Microsoft.VisualBasic
 Partial Module UNITS
 
+    ' Status of a unit family or unit type.
+    Public Const UF_NOT_DEFINED As Integer = -1
+    Public Const UF_DISABLED As Integer = 0
+    Public Const UF_ENABLED As Integer = 1
+
+    ' Unit families used here: the last one, area and diameter.
+    Public Const UNIT_F_FL As Integer = NUM_UNITS
+    Public Const UNIT_A_A As Integer = AREA_UNITS
+    Public Const UNIT_D As Integer = DIAMETER_UNITS
+
+    ' How a pressure is given: as a pressure (1) rather than a head.
+    Public Enum PdatumTypeEnum
+        pdatTypeActual = 1
+    End Enum
+
     'DESCRIPTION:
     'This module contains declarations and routines to handle
     'units conversion for the program. Also included are routines
@@ -683,7 +698,7 @@ Partial Module UNITS
                     LbCaption = UnitFamily(FamilyIndex).FamilyName
 
                     'Remove the word "Units" from the end of the caption if requestred
-                    If RemoveWordUnits = True Then LbCaption = Replace(LbCaption, " Units", "")
+                    If RemoveWordUnits = True Then LbCaption = Strings.Replace(LbCaption, " Units", "")
 
                     ' Replace above removes every " Units" in the name, not only a trailing one.
                     ' PreferredUnits is indexed by family number, so it needs an entry for every
@@ -810,7 +825,7 @@ Partial Module UNITS
         'UnitFamily
         'also see the instructions in MODULE1.BAS
 
-        GetDefaultUnits = UnitFamily(FamilyType).UnitSystem(UnitSystem)
+        GetDefaultUnits = UnitFamily(FamilyType).DefaultUnits(UnitSystem)
 
     End Function
 

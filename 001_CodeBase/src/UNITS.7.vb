@@ -19,9 +19,9 @@ Partial Module UNITS
 
     Sub Load_Time_Inverse_Units(ByVal Combo As AFTComboBox)
 
-        ' The numbers passed to LoadUnitsInCombo are UnitFamily indices. The settings writers only
+        ' The numbers passed to LoadUnitsInControl are UnitFamily indices. The settings writers only
         ' cover indices 0 to 40, so each must stay in that range.
-        LoadUnitsInCombo(Combo, 39) 'Load Units for type of unit
+        LoadUnitsInControl(Combo, 39) 'Load Units for type of unit
 
     End Sub
 
@@ -195,7 +195,7 @@ Partial Module UNITS
         ' *                                                                    *
         ' **********************************************************************
 
-        LoadUnitsInCombo(Combo, 38)   'Load Units for type of unit
+        LoadUnitsInControl(Combo, 38)   'Load Units for type of unit
 
     End Sub
 
@@ -296,12 +296,12 @@ Partial Module UNITS
         ' *                                                                    *
         ' **********************************************************************
 
-        LoadUnitsInCombo(Combo, 24)   'Load Units for type of unit
+        LoadUnitsInControl(Combo, 24)   'Load Units for type of unit
 
     End Sub
     Sub Load_Time_Long_Units(ByRef Combo As AFTComboBox)
 
-        LoadUnitsInCombo(Combo, 35)   'Load Units for type of unit
+        LoadUnitsInControl(Combo, 35)   'Load Units for type of unit
 
     End Sub
     ''' <summary>
@@ -619,7 +619,7 @@ Partial Module UNITS
         ' *                                                                    *
         ' **********************************************************************
 
-        LoadUnitsInCombo(Combo, 27)   'Load Units for type of unit
+        LoadUnitsInControl(Combo, 27)   'Load Units for type of unit
 
     End Sub
     ''' <summary>
@@ -704,11 +704,11 @@ Partial Module UNITS
         ' *                                                                    *
         ' **********************************************************************
 
-        LoadUnitsInCombo(Combo, 29)   'Load Units for type of unit
+        LoadUnitsInControl(Combo, 29)   'Load Units for type of unit
 
     End Sub
     Sub Load_Mass_Units(ByRef Combo As AFTComboBox)
-        LoadUnitsInCombo(Combo, 28)   'Load Units for type of unit
+        LoadUnitsInControl(Combo, 28)   'Load Units for type of unit
     End Sub
 
     ''' <summary>

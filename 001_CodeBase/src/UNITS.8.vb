@@ -5,6 +5,52 @@ Imports VB = Microsoft.VisualBasic
 
 Partial Module UNITS
 
+  ' Unit families of the values checked and listed here, as family numbers of UnitFamily.
+  Private Enum UnitsFamily
+    Velocity = VELOCITY_UNITS
+    JetVelocity = VELOCITY_UNITS
+    normVelocity = VELOCITY_UNITS
+    Pressure = PRESSURE_UNITS
+    GagePressure = PRESSURE_UNITS
+    AbsolutePressure = PRESSURE_ABS_UNITS
+    HeadGradient = HEAD_GRADIENT_UNITS
+    Force = FORCE_UNITS
+    Kv = KV_UNITS
+  End Enum
+
+  ' The Cv family, and the last family number.
+  Private Enum UnitBase
+    CvBase = CV_UNITS
+    Last = NUM_UNITS
+  End Enum
+
+  ' Status of a unit (GetUnitStatus).
+  Private Enum UnitsStatusEnum
+    DisabledUnits = UF_DISABLED
+    SelectedUnits = UF_ENABLED
+  End Enum
+
+  ' How a junction's pressures are given.
+  Private Enum PressOption
+    GagePressure = 1
+    AbsolutePressure = 2
+  End Enum
+
+  ' How a junction's loss model flow is given, after the kinds of GlobalMod.FlowTypeEnum.
+  Private Enum FlowUnit
+    Velocity = FlowTypeEnum.TYPE_VELOCITY
+    JetVelocity = FlowTypeEnum.FlowTypeMax + 1
+    normVelocity = FlowTypeEnum.FlowTypeMax + 2
+  End Enum
+
+  ' Loss models in rising order: from LambdaModelType on a model has pressure units, from
+  ' VariableKFactorType on also flow units.
+  Private Enum LossOption
+    LambdaModelType = 2
+    VariableKFactorType = 3
+    CompCurveType = 4
+  End Enum
+
 #Region "Conversion Routines"
 
 #Region "Inertia Routines"
@@ -144,13 +190,13 @@ Partial Module UNITS
 
   Public Sub Load_HeadGradient_Units(ByRef Combo As AFTComboBox)
 
-    LoadUnitsInCombo(Combo, UnitsFamily.HeadGradient)
+    LoadUnitsInControl(Combo, UnitsFamily.HeadGradient)
 
   End Sub
 
   Public Sub Load_Force_Units(ByRef Combo As AFTComboBox)
 
-    LoadUnitsInCombo(Combo, UnitsFamily.Force)
+    LoadUnitsInControl(Combo, UnitsFamily.Force)
 
   End Sub
 
@@ -219,7 +265,7 @@ Partial Module UNITS
 
   Public Sub Load_Cv_Units(ByRef Combo As AFTComboBox)
 
-    LoadUnitsInCombo(Combo, UnitBase.CvBase)
+    LoadUnitsInControl(Combo, UnitBase.CvBase)
 
   End Sub
 
@@ -229,7 +275,7 @@ Partial Module UNITS
 
   Public Sub Load_Kv_Units(ByRef Combo As AFTComboBox)
 
-    LoadUnitsInCombo(Combo, UnitsFamily.Kv)
+    LoadUnitsInControl(Combo, UnitsFamily.Kv)
 
   End Sub
 
@@ -341,6 +387,29 @@ Partial Module UNITS
 
     Return True
   End Function
+
+  ''' <summary>
+  ''' Enables the English units (UnitSystem 0) of family FamilyType; the others keep their status.
+  ''' </summary>
+  Public Sub SelectEnglishUnits(ByVal FamilyType As Integer)
+    Dim Index As Integer
+
+    For Index = 1 To UnitFamily(FamilyType).NumUnits
+      If UnitFamily(FamilyType).UnitType(Index).UnitSystem = 0 Then EnableUnits(FamilyType, Index)
+    Next Index
+  End Sub
+
+  ''' <summary>
+  ''' Enables the metric and SI units (UnitSystem 1 and 2) of family FamilyType; the others keep
+  ''' their status.
+  ''' </summary>
+  Public Sub SelectSIUnits(ByVal FamilyType As Integer)
+    Dim Index As Integer
+
+    For Index = 1 To UnitFamily(FamilyType).NumUnits
+      If UnitFamily(FamilyType).UnitType(Index).UnitSystem >= 1 Then EnableUnits(FamilyType, Index)
+    Next Index
+  End Sub
 
   ''' <summary>
   ''' English and SI first deselect every unit in each base, so only that system remains. Both adds

@@ -1,6 +1,113 @@
 Option Compare Text
 
 Partial Module UNITS
+
+	' Unit family of each kind of model value, as the family number of UnitFamily.
+	Private Enum SysUnit
+		LengthUnits = LENGTH_UNITS
+		AreaUnits = AREA_UNITS
+		FlowRateUnits = VOLFLOWRATE_UNITS
+		MassFlowRateUnits = MASSFLOWRATE_UNITS
+		PressureUnits = PRESSURE_UNITS
+		TemperatureUnits = TEMPERATURE_UNITS
+		DensityUnits = DENSITY_UNITS
+		PowerUnits = POWER_UNITS
+		AbsoluteRoughnessUnits = DIAMETER_UNITS
+		PressureDifferenceUnits = PRESSURE_DIFF_UNITS
+		AbsolutePressureUnits = PRESSURE_ABS_UNITS
+		CoeffOfHeatTransferUnits = CONVECTCOEFF_UNITS
+		SpecificHeatUnits = SPECIFICHEAT_UNITS
+		ViscosityUnits = VISCOSITY_UNITS
+		EnthalpyUnits = ENTHALPY_UNITS
+		HeatTransferRateUnits = HEATRATE_UNITS
+	End Enum
+
+	' Junction type numbers (JctType). Surface is a type no junction of this program has.
+	Private Enum eJct
+		Branch = JunctionTypeEnum.BRANCH
+		Tank = JunctionTypeEnum.TANK
+		FlowKnown = JunctionTypeEnum.FLOW_KNOWN
+		PresKnown = JunctionTypeEnum.PRESSURE_KNOWN
+		AreaChange = JunctionTypeEnum.AREA_CHANGE
+		Elbow = JunctionTypeEnum.ELBOW
+		Tee = JunctionTypeEnum.TEE_AND_WYE
+		Valve = JunctionTypeEnum.VALVE
+		ControlValve = JunctionTypeEnum.CONTROL_VALVE
+		CheckValve = JunctionTypeEnum.CHECK_VALVE
+		DeadEnd = JunctionTypeEnum.DEAD_END
+		Orifice = JunctionTypeEnum.ORIFICE
+		Venturi = JunctionTypeEnum.VENTURI
+		Screen = JunctionTypeEnum.SCREEN_LOSS
+		HeatExch = JunctionTypeEnum.HEAT_EXCH
+		Spray = JunctionTypeEnum.SPRAY
+		Pump = JunctionTypeEnum.PUMP
+		GenComp = JunctionTypeEnum.GENCOMP
+		ReliefValve = JunctionTypeEnum.RELIEF_VALVE
+		Surface = JunctionTypeEnum.MaxJctType + 1
+	End Enum
+
+	' Pump model (CJctPump.PumpType), as GlobalMod.PumpTypeEnum.
+	Private Enum ePumpType
+		LossCurve = PumpTypeEnum.PumpTypeCurve
+		KnownFlowrate = PumpTypeEnum.PumpTypeVolFlow
+		KnownMassFlowrate = PumpTypeEnum.PumpTypeMassFlow
+		KnownHeadRise = PumpTypeEnum.PumpTypeFixedHeadRise
+		KnownPressRise = PumpTypeEnum.PumpTypeFixedPressureRise
+	End Enum
+
+	' Pump control (CJctPump.ControlType).
+	Private Enum eControlType
+		NoneControl = 0
+		HGPControl = 1
+		SGPControl = 2
+		NFControl = 3
+		VFRControl = 4
+	End Enum
+
+	' Control valve type (CJctControlValve.ValveType): 2 regulates volumetric flow.
+	Private Enum eControlValveType
+		VFR = 2
+	End Enum
+
+	' Relief valve type (CJctReliefValve.ValveType).
+	Private Enum eReliefValve
+		SpringLoaded = 0
+		RuptureDisk = 1
+	End Enum
+
+	' Heat exchanger model (CJctHeatExch.HexType), as GlobalMod.HexEnum: a constant heat rate in.
+	Private Enum eHexType
+		AlreadyHeated = HexEnum.HexHeatInConstant
+	End Enum
+
+	' Orifice flow area type (CJctOrifice.FlowAreaType).
+	Private Enum eOrifice
+		VariableArea = 1
+	End Enum
+
+	' Valve exit type (CJctValve.ExitType).
+	Private Enum eValve
+		Atmospheric = 1
+	End Enum
+
+	' Loss model passed to CheckLossUnits for a pump given by a curve: no pressure units to check.
+	Private Enum ePressureLossType
+		NoFrictionLoss = 0
+	End Enum
+
+	' Initial flow type of a pipe (CPipe.InitialFlowType), as GlobalMod.FlowTypeEnum.
+	Private Enum ePipeFlow
+		FlowKnown = FlowTypeEnum.TYPE_VOLFLOW
+		MassFlowKnown = FlowTypeEnum.TYPE_MASSFLOW
+	End Enum
+
+	' Pipe geometry (CPipe.Geometry), as GlobalMod.PipeGeomEnum.
+	Private Enum ePipeGeometry
+		simplePipe = PipeGeomEnum.pipeGeomCylindrical
+		CoaxialPipe = PipeGeomEnum.pipeGeomAnnulus
+		OpenChannel = PipeGeomEnum.pipeGeomNonCylinder
+		HelicalCoil = PipeGeomEnum.pipeGeomHelical
+	End Enum
 	''' <summary>
 	''' Scans system, junction, pipe and design alert unit strings against their expected dimension.
 	''' ErrLocation comes back empty when no mismatch is found; otherwise each mismatch adds one

@@ -1,6 +1,58 @@
 Option Compare Text
 
 Partial Module UNITS
+    ' Unit family numbers (of UnitFamily) by the kind of data converted in GetConversionFactor.
+    Private Enum Sections
+        SectCharacterDataId = LENGTH_UNITS
+        SectAreaDataId = AREA_UNITS
+        SectVolumeDataId = VOLUME_UNITS
+        SectVelocity_Data = VELOCITY_UNITS
+        SectFlowDataId = VOLFLOWRATE_UNITS
+        SectFlowData2Id = VOLFLOWRATE_UNITS
+        SectFlowData3Id = VOLFLOWRATE_UNITS
+        SectMassFlowDataId = MASSFLOWRATE_UNITS
+        SectPressureDataId = PRESSURE_UNITS
+        SECT_PRESSURE_DATA_ID = PRESSURE_UNITS
+        SECT_TEMP_DATA_ID = TEMPERATURE_UNITS
+        SectDensityDataId = DENSITY_UNITS
+        SECT_POWER_DATA_ID = POWER_UNITS
+        SectRoughnessDataId = DIAMETER_UNITS
+        SectStatPressureDataId = PRESSURE_DIFF_UNITS
+        SectPumpHeadDataId = PRESSURE_DIFF_UNITS
+        SECT_ABS_PRESSURE_DATA_ID = PRESSURE_ABS_UNITS
+        SectSurfaceTensionDataId = PRESSURE_GRAD_UNITS
+        sectPowerDensity = HEATFLUX_UNITS
+        SECT_BTU_HR_FTR_DATA_ID = CONDUCTIVITY_UNITS
+        SECT_BTU_LBMR_DATA_ID = SPECIFICHEAT_UNITS
+        SECT_BTU_HR_FT2R_DATA_ID = CONVECTCOEFF_UNITS
+        SECT_SEC2FT5_DATA_ID = RESISTANCE_UNITS
+        SECT_LBM_SECFT_DATA_ID = VISCOSITY_UNITS
+        SECT_BTU_LBM_DATA_ID = ENTHALPY_UNITS
+        SECT_BTU_KG_DATA_ID = ENTHALPY_UNITS
+        SECT_FRACTION_DEC_DATA_ID = PERCENT_UNITS
+        SECT_HRRPBTU_DATA_ID = THERM_RESISTANCE_UNITS
+        SECT_TIME_DATA_ID = TIME_UNITS
+        SectHeatCapacityDataId = HEATRATE_UNITS
+        SECT_Temp_Delta_Data_ID = TEMPERATURE_DIFF_UNITS
+        SECT_LBM_FT_DATA_ID = WEIGHT_PER_LENGTH_UNITS
+        SECT_LBM_DATA_ID = MASS_UNITS
+        SECT_KW_HR_DATA_ID_PROC_ANAL = ENERGY_UNITS
+        SECTFT_FTDataId = HEAD_GRADIENT_UNITS
+        SECT_POT_DATA_ID = INERTIA_UNITS
+        SECT_LBF_FT_DATA_ID = TORQUE_UNITS
+        SECT_CUFT_LBM_DATA_ID = SPECIFICVOLUME_UNITS
+        SECTTimeHrsDataId = TIME_LONG_UNITS
+        SECT_LBF_DATA_ID = FORCE_UNITS
+        SECT_DEGREE_ANGLE_DATA_ID = ANGLE_UNITS
+        SECT_DECIMAL_SEC_DATA_ID = SEC_UNITS
+        SECT_FREQUENCY_DATA_ID = TIME_INVERSE_UNITS
+        SECT_NO_DIMENSION_DATA_ID = NO_UNITS
+        SECT_PERCENT_DATA_ID = NO_UNITS
+        SECT_Ratio_Data_ID = NO_UNITS
+    End Enum
+    ' Procurement and operating costs are both in the money family.
+    Private Const SECT_PROCUREMENT_COST_DATA_ID As Integer = MONETARY_UNITS
+    Private Const SECT_OPERATING_COST_DATA_ID As Integer = MONETARY_UNITS
     '****************************************************************************
     '      UNITS.BAS - This file contains all functions and subroutines
     '                  necessary for performing numerous units
@@ -10,7 +62,7 @@ Partial Module UNITS
     Public Const ONE_G As Double = 32.17404 ' Value in terms of lbm and ft
     Public Const ONE_G_SI As Double = 9.81 ' Value in SI units.
     ' Note that this value has been rounded from the actual of 9.80665
-    Public UnitFamily() As ArrowUnits.CUnitFamily
+    Public UnitFamily() As CUnitFamily
 
 
     'Old Definitions
@@ -299,7 +351,7 @@ Partial Module UNITS
         ' PreferredUnits is indexed in step with UnitFamily, so both must hold families 0 to 40.
         ' Inactive families are skipped and keep their current units.
         For n As Integer = 0 To 40
-            If UnitFamily(n).FamilyStatus = Enums.FamilyStatusEnum.FamilyActive Then
+            If UnitFamily(n).FamilyStatus = UF_ENABLED Then
                 UnitFamily(n).MakePreferredUnitAvailable(COMPDATA.ParameterData.PreferredUnits(n))
             End If
         Next
@@ -612,12 +664,12 @@ Partial Module UNITS
         For i = StartingPoint To EndingPoint
 
             With UnitFamily(i)
-                If .FamilyStatus = Enums.FamilyStatusEnum.FamilyActive Then
+                If .FamilyStatus = UF_ENABLED Then
                     'if the family is Active then look through its units.
                     ExitFlag = 0
                     ' Units within a family are numbered from 1, not 0.
                     For J = 1 To .NumUnits
-                        If .UnitType(J).Status = Enums.UnitStatusEnum.UnitOpened Then
+                        If .UnitType(J).Status = UF_ENABLED Then
                             ExitFlag = -1 'If there is atleast one unit opened set Flag.
                             Exit For
                         End If

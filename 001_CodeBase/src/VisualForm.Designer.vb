@@ -191,7 +191,7 @@ Partial Class VisualForm
         '
         'DiagramVR
         '
-        Me.DiagramVR.AFTLastSelection = Nothing
+        Me.DiagramVR.RENVEVIALastSelection = Nothing
         Me.DiagramVR.AFTPipeDrawStyle = AFTDiagram.AFTPipeDrawStyleEnum.line
         Me.DiagramVR.AllowCopy = False
         Me.DiagramVR.AllowDragOut = False

@@ -60,6 +60,16 @@ Partial Friend Class VisualForm
 
         AddHandler Load, AddressOf Form_Load
     End Sub
+
+    ''' <summary>
+    ''' Joined to Load in New.
+    ''' </summary>
+    Private Sub Form_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+        SetFonts(Me)
+        ' With Dock Fill, z-order decides layout. Bringing the panel to the front makes it fill
+        ' only the space left by the docked bars and the time-step panel.
+        AftPanel1.BringToFront()
+    End Sub
 #End Region
 
 #Region "Procedures for Setting Up Arrangements of Mass Objects"
@@ -424,7 +434,7 @@ Partial Friend Class VisualForm
         Else
             Try
                 For Each jct As RENVEVIADiagramJunction In TempJunctions
-                    jct.AFTPaintSelected = False
+                    jct.RENVEVIAPaintSelected = False
                 Next
             Catch ex As Exception
 

@@ -78,7 +78,7 @@ Partial Friend Class VisualReport_Form
     Friend CurrentTime As Single
     Dim SliderSetupActive As Boolean
     Dim SelectedGoObject As Northwoods.Go.GoObject
-    Dim TempJunctions As New List(Of AFTView_Junction)
+    Dim TempJunctions As New List(Of RENVEVIADiagramJunction)
     ''' <summary>
     ''' The Pan and Point checks are reset before the Select. Annotate mode leaves DiagramVR's tool
     ''' as it is, Pan installs a new AFTPan, and every other mode stops the current tool, so Tool
@@ -493,8 +493,8 @@ Partial Friend Class VisualReport_Form
         ' Only a single selected annotation, or its line, has its location, size and line points
         ' copied back to its AFTAnnotation. Any other selection count is cleared.
         If DiagramVR.Selection.Count = 1 Then
-            If TypeOf DiagramVR.Selection.First Is AFTView_Annotation Then
-                Dim tempGoAnnotation As AFTView_Annotation = CType(DiagramVR.Selection.First, AFTView_Annotation)
+            If TypeOf DiagramVR.Selection.First Is AFTDiagramAnnotation Then
+                Dim tempGoAnnotation As AFTDiagramAnnotation = CType(DiagramVR.Selection.First, AFTDiagramAnnotation)
                 AnnotationObject = ComponentData.AnnotationMgr.GetAnnotationIndex(tempGoAnnotation)
                 If tempGoAnnotation.AFTAnnotation Is Nothing Then
                 Else
@@ -506,7 +506,7 @@ Partial Friend Class VisualReport_Form
                 End If
             End If
             If TypeOf DiagramVR.Selection.First Is AFTDiagramAnnotationLine Then
-                Dim tempGoAnnotation As AFTView_Annotation = CType(DiagramVR.Selection.First, AFTDiagramAnnotationLine).parentAnnotation
+                Dim tempGoAnnotation As AFTDiagramAnnotation = CType(DiagramVR.Selection.First, AFTDiagramAnnotationLine).parentAnnotation
                 AnnotationObject = ComponentData.AnnotationMgr.GetAnnotationIndex(tempGoAnnotation)
                 If tempGoAnnotation.AFTAnnotation Is Nothing Then
                 Else
@@ -527,7 +527,7 @@ Partial Friend Class VisualReport_Form
         Else
             ' Junctions and pipes are never left selected in this view.
             Select Case True
-                Case TypeOf SelectedGoObject Is AFTView_Junction, TypeOf SelectedGoObject Is AFTView_Pipe
+                Case TypeOf SelectedGoObject Is RENVEVIADiagramJunction, TypeOf SelectedGoObject Is AFTDiagramPipe
                     DiagramVR.Selection.Clear()
             End Select
         End If
@@ -538,14 +538,14 @@ Partial Friend Class VisualReport_Form
     Private Sub vw_ObjectGotSelection(ByVal sender As Object, ByVal e As Northwoods.Go.GoSelectionEventArgs) Handles DiagramVR.ObjectGotSelection
         ' Only text, annotations, annotation lines and the legend may stay selected; anything else
         ' is removed as soon as it is selected.
-        If TypeOf e.GoObject Is Northwoods.Go.GoText Or TypeOf e.GoObject Is AFTView_Annotation Or TypeOf e.GoObject Is AFTDiagramAnnotationLine Or TypeOf e.GoObject Is GoAFTLegend Then
+        If TypeOf e.GoObject Is Northwoods.Go.GoText Or TypeOf e.GoObject Is AFTDiagramAnnotation Or TypeOf e.GoObject Is AFTDiagramAnnotationLine Or TypeOf e.GoObject Is GoAFTLegend Then
         Else
             DiagramVR.Selection.Remove(e.GoObject)
         End If
         StoreTextLocations()
     End Sub
     Private StartPoint As PointF
-    Private GoCurrentAnnotation As AFTView_Annotation
+    Private GoCurrentAnnotation As AFTDiagramAnnotation
     Private Sub DiagramVR_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles DiagramVR.MouseDown
         Dim tempObj As GoObject
         Dim tempGoObject As GoObject
@@ -561,7 +561,7 @@ Partial Friend Class VisualReport_Form
             Select Case mvarVisualReportMode
                 Case visualreportModeEnum.visualreportModeAnnotate
                     DiagramVR.AllowSelect = False
-                    GoCurrentAnnotation = New AFTView_Annotation()
+                    GoCurrentAnnotation = New AFTDiagramAnnotation()
                     GoCurrentAnnotation.Position = DiagramVR.LastInput.DocPoint
                     ' The annotation starts at 1 x 1 at the click point and is grown by
                     ' DiagramVR_MouseMove while the button is held.
@@ -584,14 +584,14 @@ Partial Friend Class VisualReport_Form
                                     End Try
                                 End If
                             Case Else
-                                If TypeOf tempObj Is AFTDiagramImage Or TypeOf tempObj Is AFTView_Annotation Or TypeOf tempObj Is AFTView_Pipe Then
+                                If TypeOf tempObj Is AFTDiagramImage Or TypeOf tempObj Is AFTDiagramAnnotation Or TypeOf tempObj Is AFTDiagramPipe Then
                                     tempGoObject = tempObj
                                 ElseIf TypeOf tempObj Is AFTDiagramAnnotationLine Then
                                     tempGoObject = tempObj
-                                ElseIf TypeOf tempObj Is AFTView_Junction Then
+                                ElseIf TypeOf tempObj Is RENVEVIADiagramJunction Then
                                     ' For a junction, its image is tracked rather than the node
                                     ' itself.
-                                    tempGoObject = CType(tempObj, AFTView_Junction).Image
+                                    tempGoObject = CType(tempObj, RENVEVIADiagramJunction).Image
                                 Else
                                     tempObj.InvalidateViews()
                                 End If
@@ -687,15 +687,15 @@ Partial Friend Class VisualReport_Form
     End Sub
 
     Private Sub DiagramVR_ObjectDoubleClicked(sender As Object, e As GoObjectEventArgs) Handles DiagramVR.ObjectDoubleClicked
-        Dim tempGoAnnotation As AFTView_Annotation
+        Dim tempGoAnnotation As AFTDiagramAnnotation
         Select Case True
-            Case TypeOf e.GoObject.ParentNode Is AFTView_Junction, TypeOf e.GoObject.ParentNode Is AFTDiagramLabel
+            Case TypeOf e.GoObject.ParentNode Is RENVEVIADiagramJunction, TypeOf e.GoObject.ParentNode Is AFTDiagramLabel
                 If TypeOf e.GoObject.ParentNode Is AFTDiagramLabel Then
                 Else
                 End If
             Case TypeOf e.GoObject.ParentNode Is AFTDiagramImage
-            Case TypeOf e.GoObject.ParentNode Is AFTView_Pipe
-            Case TypeOf e.GoObject.ParentNode Is AFTView_Annotation
+            Case TypeOf e.GoObject.ParentNode Is AFTDiagramPipe
+            Case TypeOf e.GoObject.ParentNode Is AFTDiagramAnnotation
                 tempGoAnnotation = e.GoObject.ParentNode
             Case Else
         End Select
@@ -859,7 +859,7 @@ Partial Friend Class VisualReport_Form
             FORMMDI.tsbMagnifierVR.ImageOptions.Image = My.Resources.AFT16_FisheyeChecked
         End If
     End Sub
-    Friend Sub MagnifierZoom(ZoomLevel As AFTView_Magnifier_Form.MagnifierZoomEnum)
+    Friend Sub MagnifierZoom(ZoomLevel As RENVEVIAView_Magnifier_Form.MagnifierZoomEnum)
         Dim TempItem As DevExpress.XtraBars.BarButtonItem
         ' All three are unchecked first so that at most one stays checked. A value not listed
         ' leaves none checked.
@@ -868,14 +868,14 @@ Partial Friend Class VisualReport_Form
         FORMMDI.tb_Workspace_Magnifier_ZoomSize50.Checked = False
 
         Select Case ZoomLevel
-            Case AFTView_Magnifier_Form.MagnifierZoomEnum.Zoom100
-                FormMagnifierVR.MagnifierZoom = AFTView_Magnifier_Form.MagnifierZoomEnum.Zoom100
+            Case RENVEVIAView_Magnifier_Form.MagnifierZoomEnum.Zoom100
+                FormMagnifierVR.MagnifierZoom = RENVEVIAView_Magnifier_Form.MagnifierZoomEnum.Zoom100
                 FORMMDI.tb_Workspace_Magnifier_ZoomSize100.Checked = True
-            Case AFTView_Magnifier_Form.MagnifierZoomEnum.Zoom200
-                FormMagnifierVR.MagnifierZoom = AFTView_Magnifier_Form.MagnifierZoomEnum.Zoom200
+            Case RENVEVIAView_Magnifier_Form.MagnifierZoomEnum.Zoom200
+                FormMagnifierVR.MagnifierZoom = RENVEVIAView_Magnifier_Form.MagnifierZoomEnum.Zoom200
                 FORMMDI.tb_Workspace_Magnifier_ZoomSize200.Checked = True
-            Case AFTView_Magnifier_Form.MagnifierZoomEnum.Zoom50
-                FormMagnifierVR.MagnifierZoom = AFTView_Magnifier_Form.MagnifierZoomEnum.Zoom50
+            Case RENVEVIAView_Magnifier_Form.MagnifierZoomEnum.Zoom50
+                FormMagnifierVR.MagnifierZoom = RENVEVIAView_Magnifier_Form.MagnifierZoomEnum.Zoom50
                 FORMMDI.tb_Workspace_Magnifier_ZoomSize50.Checked = True
         End Select
     End Sub
@@ -906,7 +906,7 @@ Partial Friend Class VisualReport_Form
         FORMMDI.SetActiveForm(FORMWorkspace)
     End Sub
 
-    Friend Sub MagnifierSize(ByVal SizeLevel As AFTView_Magnifier_Form.MagnifierSizeEnum)
+    Friend Sub MagnifierSize(ByVal SizeLevel As RENVEVIAView_Magnifier_Form.MagnifierSizeEnum)
 
         ' This follows the same uncheck-then-check rule as MagnifierZoom.
         FORMMDI.tb_Workspace_Magnifier_EyeSizeLarge.Checked = False
@@ -914,14 +914,14 @@ Partial Friend Class VisualReport_Form
         FORMMDI.tb_Workspace_Magnifier_EyeSizeSmall.Checked = False
 
         Select Case SizeLevel
-            Case AFTView_Magnifier_Form.MagnifierSizeEnum.Large
-                FormMagnifierVR.MagnifierSize = AFTView_Magnifier_Form.MagnifierSizeEnum.Large
+            Case RENVEVIAView_Magnifier_Form.MagnifierSizeEnum.Large
+                FormMagnifierVR.MagnifierSize = RENVEVIAView_Magnifier_Form.MagnifierSizeEnum.Large
                 FORMMDI.tb_Workspace_Magnifier_EyeSizeLarge.Checked = True
-            Case AFTView_Magnifier_Form.MagnifierSizeEnum.Medium
-                FormMagnifierVR.MagnifierSize = AFTView_Magnifier_Form.MagnifierSizeEnum.Medium
+            Case RENVEVIAView_Magnifier_Form.MagnifierSizeEnum.Medium
+                FormMagnifierVR.MagnifierSize = RENVEVIAView_Magnifier_Form.MagnifierSizeEnum.Medium
                 FORMMDI.tb_Workspace_Magnifier_EyeSizeMedium.Checked = True
-            Case AFTView_Magnifier_Form.MagnifierSizeEnum.Small
-                FormMagnifierVR.MagnifierSize = AFTView_Magnifier_Form.MagnifierSizeEnum.Small
+            Case RENVEVIAView_Magnifier_Form.MagnifierSizeEnum.Small
+                FormMagnifierVR.MagnifierSize = RENVEVIAView_Magnifier_Form.MagnifierSizeEnum.Small
                 FORMMDI.tb_Workspace_Magnifier_EyeSizeSmall.Checked = True
         End Select
     End Sub

@@ -251,7 +251,7 @@ Partial Module WORKMOD
             End If
             ' Grid snapping, the handles and the label are redone for every pipe after each
             ' change, so they match the new points.
-            PipeObj(k).GoPipe.RENVEVIASnapToGrid(vw)
+            PipeObj(k).GoPipe.AFTSnapToGrid(vw)
             PipeObj(k).GoPipe.RealLink.AddSelectionHandles(vw.Selection, PipeObj(k).GoPipe)
             PipeObj(k).WSLabelDefaultLocation = True
             PipeObj(k).UpdateLabel(True)

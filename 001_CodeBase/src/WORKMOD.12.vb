@@ -236,7 +236,7 @@ ERROR_Renamed:
         Dim SelBounds As RectangleF
         Dim GoAnnotationLine As PointF
         Dim XOffset As Single
-        Dim SelBoundsAll As AFTBounds
+        Dim SelBoundsAll As RENVEVIABounds
         Dim OldJctLabel As String
         Dim FailMsgPrefix As String
         Dim GridCellSizeWidth As Single

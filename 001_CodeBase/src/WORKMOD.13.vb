@@ -470,7 +470,7 @@ Partial Module WORKMOD
             End If
         End If
         ' Line color
-        Vw.AFTGridLineColor = Settings.GridColor
+        Vw.RENVEVIAGridLineColor = Settings.GridColor
 
         ' Auto-scroll I think should be default Off for Version 2
         ' and not visible in the preferences

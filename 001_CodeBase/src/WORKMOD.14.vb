@@ -15,7 +15,7 @@ Imports System.Web.HttpUtility
 Partial Module WORKMOD
 
 
-    Private Sub WorkspaceUndoDelete(ByVal wrkspace As RENVEVIADiagram)
+    Private Sub WorkspaceUndoDelete(ByVal wrkspace As AFTDiagram)
 
         '--------------------------------------------------------------------------------
         '   Purpose:  Undoes an object delete in the Workspace
@@ -667,7 +667,7 @@ Partial Module WORKMOD
     End Sub
 
 
-    Sub SetupObjectLabel(ByVal obj As RENVEVIADiagramObject)
+    Sub SetupObjectLabel(ByVal obj As AFTDiagramObject)
 
         Try
             Select Case obj.RENVEVIAType
@@ -731,7 +731,7 @@ Partial Module WORKMOD
     End Sub
 
 
-    Sub UpdateObjectLabel(ByVal Obj As RENVEVIADiagramObject)
+    Sub UpdateObjectLabel(ByVal Obj As AFTDiagramObject)
         Dim newlabel As String
 
         Try

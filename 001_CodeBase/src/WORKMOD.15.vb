@@ -158,7 +158,7 @@ Partial Module WORKMOD
         ' after all junction moves are done.
         For JctIndex = 1 To MaxJctIndex
             With JctObj(JctIndex)
-                .GoJunction.AFTSnapToGrid(FORMWorkspace.DiagramWS)
+                .GoJunction.RENVEVIASnapToGrid(FORMWorkspace.DiagramWS)
                 Dim temp As Boolean = False
                 WORKMOD.MoveJunctionOffAJunction(.GoJunction, FORMWorkspace.DiagramWS, temp)
             End With
@@ -240,7 +240,7 @@ Partial Module WORKMOD
                                 ' In isometric mode the step is the isometric snap distance rather
                                 ' than the cell width, so the moved junction lands back on the
                                 ' isometric grid.
-                                jct.DoMove(diagram, jct.Location, New PointF(jct.Location.X + CType(diagram.Grid, RENVEVIAViewGrid).AFTIsometricSnapRightDistance, jct.Location.Y))
+                                jct.DoMove(diagram, jct.Location, New PointF(jct.Location.X + CType(diagram.Grid, RENVEVIAViewGrid).RENVEVIAIsometricSnapRightDistance, jct.Location.Y))
                             Else
                                 jct.DoMove(diagram, jct.Location, New PointF(jct.Location.X + diagram.GridCellSize.Width, jct.Location.Y))
                             End If
@@ -250,11 +250,11 @@ Partial Module WORKMOD
                             JunctionWasMoved = True
                             ' MoveCounter counts only moves of a junction other than the last one
                             ' moved. Repeated steps of the same junction count once.
-                            If LastJunctionIndex = jct.AFTJunction.JctIndex Then
+                            If LastJunctionIndex = jct.RENVEVIAJunction.JctIndex Then
                             Else
                                 MoveCounter = MoveCounter + 1
                             End If
-                            LastJunctionIndex = jct.AFTJunction.JctIndex
+                            LastJunctionIndex = jct.RENVEVIAJunction.JctIndex
 
                             ' Pipes ending here get their last point moved and pipes starting here
                             ' get their first point moved, so the pipes stay attached to the

@@ -479,7 +479,7 @@ GetOutNow:
 
     End Function
 
-    Public Sub SelectionMoved(Diagram As RENVEVIADiagram)
+    Public Sub SelectionMoved(Diagram As AFTDiagram)
         'Do something when the user moves the graphics selection on the diagram
         Dim E As GoCollectionEnumerator
 
@@ -494,7 +494,7 @@ GetOutNow:
             Select Case True
                 ' For an image the junction is its Parent, so the cast is on Parent, not on the
                 ' image itself.
-                Case TypeOf E.Current Is RENVEVIADiagramImage
+                Case TypeOf E.Current Is AFTDiagramImage
                     'An image is always a junction
                     If COMPDATA.WorkspacePref.SnapToGrid() <> 0 Then 'Snap it if we are doing the grid thing
                         ' Junctions are moved off other junctions only while grid snapping is on.
@@ -520,7 +520,7 @@ GetOutNow:
                     End With
 
                 Case TypeOf E.Current Is AFTDiagramPipe
-                    With CType(E.Current, AFTDiagramPipe).RENVEVIAPipe
+                    With CType(E.Current, AFTDiagramPipe).AFTPipe
                         'Just in case the vectors wrong...
                         PipeChangeEffect(.PipeIndex, True)
                     End With

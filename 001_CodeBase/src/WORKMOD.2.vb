@@ -102,12 +102,12 @@ Partial Module WORKMOD
     ''' <summary>
     ''' Moves a diagram object to p. No value is ever returned, so callers get Nothing.
     ''' </summary>
-    Function doMove(v As RENVEVIADiagram, o As GoObject, p As PointF)
+    Function doMove(v As AFTDiagram, o As GoObject, p As PointF)
         If TypeOf o Is AFTDiagramPipe Then
             o.DoMove(v, o.Location, p)
             ' Pipes are snapped to the grid after the move, so the snap works from the new
             ' position. Junctions are not snapped.
-            CType(o, AFTDiagramPipe).RENVEVIASnapToGrid(v)
+            CType(o, AFTDiagramPipe).AFTSnapToGrid(v)
         Else
             o.DoMove(v, o.Location, p)
         End If
@@ -117,7 +117,7 @@ Partial Module WORKMOD
     ''' bounds. Passing Nothing for Diagram uses the workspace diagram.
     ''' </summary>
     Public Sub AlignObjects(ByVal Objs As COMPDATA.objtypesEnum,
-ByVal align As AlignObjectsEnum, Diagram As RENVEVIADiagram)
+ByVal align As AlignObjectsEnum, Diagram As AFTDiagram)
         Dim a As RENVEVIABounds
         Dim dx As Single
         Dim dy As Single
@@ -126,13 +126,13 @@ ByVal align As AlignObjectsEnum, Diagram As RENVEVIADiagram)
             Diagram = FORMWorkspace.DiagramWS
         End If
         ' Bounds must be recomputed before the RENVEVIABoundsSelected values are read below.
-        Diagram.RENVEVIABoundsCompute(True)
+        Diagram.AFTBoundsCompute(True)
         ' An empty selection leaves everything in place.
         If (Diagram.Selection.Count = 0) Then Exit Sub
         ' For any other Objs value neither loop below runs, so nothing moves.
         Select Case Objs
             Case COMPDATA.objtypesEnum.objtypeBoth
-                a = Diagram.RENVEVIABoundsSelectedAll
+                a = Diagram.AFTBoundsSelectedAll
             Case COMPDATA.objtypesEnum.objtypePipe
                 a = Diagram.RENVEVIABoundsSelectedPipes
             Case COMPDATA.objtypesEnum.objtypeJct

@@ -22,7 +22,7 @@ Partial Module WORKMOD
         End If
 
         FORMWorkspace.UndoFlag = editEnum.EditNone
-        FORMWorkspace.DiagramWS.RENVEVIAClear()
+        FORMWorkspace.DiagramWS.AFTClear()
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
         ToolboxLabelStyle = 1
         ModelSavedFlag = True
@@ -237,7 +237,7 @@ Partial Module WORKMOD
     End Function
 
     'Sets up junction object (assigns icon, etc), and add it to the workspace if doing IsoView paste
-    Public Sub LoadAndSetupJctIcon(ByRef JctIndex As Integer, ByVal WrkSpace As RENVEVIADiagram, ByVal DisaplayMessages As Boolean, Optional ByRef UseImageIndex As Integer = 0)
+    Public Sub LoadAndSetupJctIcon(ByRef JctIndex As Integer, ByVal WrkSpace As AFTDiagram, ByVal DisaplayMessages As Boolean, Optional ByRef UseImageIndex As Integer = 0)
         Dim ErrNumber As Integer
         Dim imageIdx As Integer
 
@@ -262,7 +262,7 @@ Partial Module WORKMOD
             ' clipboard text is being processed. Otherwise it is snapped when snap-after-drag or
             ' isometric drawing is on, then passed to MoveJunctionOffAJunction.
             If (My.Computer.Keyboard.ShiftKeyDown Or My.Computer.Keyboard.CtrlKeyDown) And (Not DoingProcessClipStr) Then
-            ElseIf FORMWorkspace.DiagramWS.GridSnapDrag = Northwoods.Go.GoViewSnapStyle.After Or FORMWorkspace.DiagramWS.RENVEVIAPipeDrawStyle = RENVEVIADiagram.RENVEVIAPipeDrawStyleEnum.Isometric Then
+            ElseIf FORMWorkspace.DiagramWS.GridSnapDrag = Northwoods.Go.GoViewSnapStyle.After Or FORMWorkspace.DiagramWS.AFTPipeDrawStyle = AFTDiagram.AFTPipeDrawStyleEnum.Isometric Then
                 JctObj(JctIndex).GoJunction.RENVEVIASnapToGrid(WrkSpace)
                 MoveJunctionOffAJunction(JctObj(JctIndex).GoJunction, WrkSpace, False)
             End If

@@ -93,7 +93,7 @@ Partial Module WORKMOD
         Dim boundsall = Diagram.AFTBoundsAll
 
         'Setup the offsets for the paste
-        Dim SelectionBounds As AFTBounds = Diagram.AFTBoundsSelectedAll
+        Dim SelectionBounds As RENVEVIABounds = Diagram.AFTBoundsSelectedAll
         Dim ProposedLocation As PointF = New PointF(SelectionBounds.Right, SelectionBounds.bottom)
         Dim AvailableSpaceRectangle = Diagram.AFTGetAvailableRectangle(SelectionBounds, ProposedLocation)
         DeltaX = AvailableSpaceRectangle.X - SelectionBounds.Left

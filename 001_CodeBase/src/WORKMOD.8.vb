@@ -175,7 +175,7 @@ Partial Module WORKMOD
     Public Sub ChangeWorkspaceCenter(Optional ByRef TypeFlag As ObjSelectEnum = ObjSelectEnum.ObjSelectWorkspaceSelected)
         ' Other flag values leave the center unchanged.
         If TypeFlag = ObjSelectEnum.ObjSelectWorkspaceSelected Then
-            FORMWorkspace.DiagramWS.RENVEVIASetCenter(RENVEVIADiagram.RENVEVIASetCenterEnum.RENVEVIANewCenterPTF,
+            FORMWorkspace.DiagramWS.RENVEVIASetCenter(AFTDiagram.RENVEVIASetCenterEnum.RENVEVIANewCenterPTF,
                New Point(0, 0))
         End If
     End Sub

@@ -2,7 +2,7 @@ Partial Class WorkspaceForm
     Inherits System.Windows.Forms.Form
 
     Public WithEvents _IMG_Junction_0 As System.Windows.Forms.PictureBox
-    Friend WithEvents DiagramWS As CodeBase.RENVEVIADiagram
+    Friend WithEvents DiagramWS As CodeBase.AFTDiagram
     Friend WithEvents panelAlign As System.Windows.Forms.Panel
     Public WithEvents OPT_JctLabLoc_TopRight As System.Windows.Forms.RadioButton
     Public WithEvents OPT_JctLabLoc_BottomRight As System.Windows.Forms.RadioButton

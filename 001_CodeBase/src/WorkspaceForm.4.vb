@@ -128,14 +128,14 @@ Partial Friend Class WorkspaceForm
             Case TypeOf e.GoObject.ParentNode Is RENVEVIADiagramJunction, TypeOf e.GoObject.ParentNode Is AFTDiagramLabel
                 If TypeOf (e.GoObject.ParentNode) Is AFTDiagramLabel Then
                     JunctionObj = DirectCast(e.GoObject, AFTDiagramLabel).ParentObj
-                    JctIdx = JunctionObj.AFTJunction.JctIndex
+                    JctIdx = JunctionObj.RENVEVIAJunction.JctIndex
                 Else
                     JunctionObj = e.GoObject.ParentNode
-                    JctIdx = JunctionObj.AFTJunction.JctIndex
+                    JctIdx = JunctionObj.RENVEVIAJunction.JctIndex
                 End If
             Case TypeOf e.GoObject.ParentNode Is AFTDiagramImage
                 JunctionObj = e.GoObject.ParentNode
-                JctIdx = JunctionObj.AFTJunction.JctIndex
+                JctIdx = JunctionObj.RENVEVIAJunction.JctIndex
 
             Case TypeOf e.GoObject.ParentNode Is AFTDiagramPipe
                 PipeObj = e.GoObject.ParentNode
@@ -239,7 +239,7 @@ Proc_Exit:
             x.MoveNext()
             If TypeOf (x.Current) Is AFTDiagramLabel Then
                 If TypeOf (x.Current) Is RENVEVIADiagramJunction Then
-                    DirectCast(x.Current.Parent, RENVEVIADiagramJunction).AFTPipe.WSLabelDefaultLocation = False
+                    DirectCast(x.Current.Parent, RENVEVIADiagramJunction).RENVEVIAPipe.WSLabelDefaultLocation = False
                 ElseIf TypeOf (x.Current) Is AFTDiagramPipe Then
                     DirectCast(x.Current.Parent, AFTDiagramPipe).AFTJunction.WSLabelDefaultLocation = False
                 End If
@@ -287,7 +287,7 @@ Proc_Exit:
                 ToolTipPropertiesShown = True
             End If
         Else
-            globalToolTipShow(GoCurrentJunction.AFTJunction, DiagramWS, PopUpConstants.popupSelectData, True)
+            globalToolTipShow(GoCurrentJunction.RENVEVIAJunction, DiagramWS, PopUpConstants.popupSelectData, True)
             ToolTipPropertiesShown = True
         End If
         ' Stopping here makes the tooltip appear once per press.
@@ -632,7 +632,7 @@ Proc_Exit:
 
                                     SourcePipe.ToPort = Nothing
                                 Next
-                                thisJcn.AFTJunction.RemoveAllPipes()
+                                thisJcn.RENVEVIAJunction.RemoveAllPipes()
                             End If
                         Next
                         FirstDrag = False

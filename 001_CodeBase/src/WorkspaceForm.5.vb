@@ -25,7 +25,7 @@ Partial Friend Class WorkspaceForm
     ''' gesture.
     ''' </summary>
     Friend Sub vw_MouseUp(ByVal eventSender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles DiagramWS.MouseUp
-        DiagramWS.RENVEVIAMouseDownRENVEVIADiagramPipeRealLinks.Clear()
+        DiagramWS.AFTMouseDownAFTDiagramPipeRealLinks.Clear()
         ' While a paste is being placed, only the object being pasted may stay selected. Nothing
         ' else in this handler runs.
         If WorkspaceMode = workspaceModeEnum.workspaceModePrepaste Then
@@ -69,13 +69,13 @@ Partial Friend Class WorkspaceForm
             ' the next release.
             SelectionMoved = False
             ' skip this check if moved selection contains only a label
-            If DiagramWS.Selection.Count = 1 And TypeOf DiagramWS.Selection.First Is RENVEVIADiagramLabel Then
+            If DiagramWS.Selection.Count = 1 And TypeOf DiagramWS.Selection.First Is AFTDiagramLabel Then
                 GoTo SkipUndoCheck
             End If
             ' check enabledness state for edit commands (deletability)
             For Each GoObj In DiagramWS.Selection
                 If TypeOf GoObj Is AFTDiagramAnnotation _
-                  Or TypeOf GoObj Is RENVEVIADiagramAnnotationLine Then
+                  Or TypeOf GoObj Is AFTDiagramAnnotationLine Then
                     ' account for new, prev-disabled edit commands
                 Else
                     ModelChangeEffect(-1, True, cancelEdit)
@@ -96,11 +96,11 @@ SkipUndoCheck:
             For iSel = 0 To DiagramWS.Selection.Count - 1
                 objEnumerator.MoveNext()
                 Select Case True
-                    Case TypeOf objEnumerator.Current Is RENVEVIADiagramImage           'SHADOW
+                    Case TypeOf objEnumerator.Current Is AFTDiagramImage           'SHADOW
                         ' The junction is nudged off any junction it landed on before
                         ' JctChangeEffect runs, so the model gets the position after the nudge.
                         If WorkspacePref.SnapToGrid Then
-                            MoveJunctionOffAJunction(CType(CType(objEnumerator.Current, RENVEVIADiagramImage).Parent, RENVEVIADiagramJunction), DiagramWS, False)   'SHADOW
+                            MoveJunctionOffAJunction(CType(CType(objEnumerator.Current, AFTDiagramImage).Parent, RENVEVIADiagramJunction), DiagramWS, False)   'SHADOW
                         End If
                         ' A selected junction image is handled through its parent junction, just
                         ' as if the junction group itself had been selected.
@@ -113,11 +113,11 @@ SkipUndoCheck:
                         CurJunction = CType(objEnumerator.Current, RENVEVIADiagramJunction).RENVEVIAJunction         'SHADOW
                         JctChangeEffect(CurJunction.JctIndex, False)       'SHADOW
                     Case TypeOf objEnumerator.Current Is AFTDiagramPipe                    'SHADOW
-                        PipeChangeEffect(CType(objEnumerator.Current, AFTDiagramPipe).RENVEVIAPipe.PipeIndex, False)
+                        PipeChangeEffect(CType(objEnumerator.Current, AFTDiagramPipe).AFTPipe.PipeIndex, False)
                 End Select
             Next iSel
             If DiagramWS.Selection.Count > 0 Then                               'Skip if all deselected
-                If TypeOf DiagramWS.Selection.First Is RENVEVIADiagramLabel Then
+                If TypeOf DiagramWS.Selection.First Is AFTDiagramLabel Then
                 Else
                     SetModelStatus(False, False, True)
                     ModelChangeEffect(-1, False, False)
@@ -185,7 +185,7 @@ SkipUndoCheck:
                                 UndoFlag = editEnum.EditNone
                             End With
                         Case workspaceModeEnum.workspaceModeDrawMultiplePipe, workspaceModeEnum.workspaceModeDrawSinglePipe
-                            If DiagramWS.RENVEVIAPipeDrawStyle = RENVEVIADiagram.RENVEVIAPipeDrawStyleEnum.Isometric Then
+                            If DiagramWS.RENVEVIAPipeDrawStyle = AFTDiagram.RENVEVIAPipeDrawStyleEnum.Isometric Then
                                 ' In isometric drawing the pipe snaps before PipeChangeEffect, so
                                 ' the model gets the snapped coordinates.
                                 GoCurrentPipe.RENVEVIASnapToGrid(DiagramWS)
@@ -220,9 +220,9 @@ SkipUndoCheck:
 
                         'this should catch labels moved, as these are selected by themselves 
                         '... cannot do labels moved to copy more than one at a time
-                        If TypeOf (objEnumerator.Current) Is RENVEVIADiagramLabel Then
+                        If TypeOf (objEnumerator.Current) Is AFTDiagramLabel Then
                             If TypeOf objEnumerator.Current.Parent Is AFTDiagramPipe Then
-                                PipeChangeEffect(CType(objEnumerator.Current.Parent, AFTDiagramPipe).RENVEVIAPipe.PipeIndex, True)   'SHADOW
+                                PipeChangeEffect(CType(objEnumerator.Current.Parent, AFTDiagramPipe).AFTPipe.PipeIndex, True)   'SHADOW
                             ElseIf TypeOf objEnumerator.Current.Parent Is RENVEVIADiagramJunction Then
                                 CurJunction = CType(objEnumerator.Current.Parent, RENVEVIADiagramJunction).RENVEVIAJunction
                                 JctChangeEffect(CurJunction.JctIndex, True)   'SHADOW
@@ -298,7 +298,7 @@ SkipUndoCheck:
             Select Case True
                 Case TypeOf objEnumerator.Current Is AFTDiagramPipe
                     CurRENVEVIAPipe = CType(objEnumerator.Current, AFTDiagramPipe)
-                    PipeChangeEffect(CurRENVEVIAPipe.RENVEVIAPipe.PipeIndex, False)
+                    PipeChangeEffect(CurRENVEVIAPipe.AFTPipe.PipeIndex, False)
                     Select Case DiagramWS.Tool.ToString
                         Case Else
                             Select Case DiagramWS.SelectInRectangleStyle
@@ -308,7 +308,7 @@ SkipUndoCheck:
                                     FromPoint = StartPoint
                                     ToPoint = DiagramWS.LastInput.DocPoint
 
-                                    FromRect = RENVEVIADiagram.RENVEVIAGetRectangleFrom2Points(FromPoint, ToPoint)
+                                    FromRect = AFTDiagram.AFTGetRectangleFrom2Points(FromPoint, ToPoint)
                                     ' A rectangle under 5 units wide or high is treated as a
                                     ' click, so every pipe is kept. For example, a drag from
                                     ' (10,10) to (13,40) is 3 wide and filters nothing.
@@ -617,7 +617,7 @@ SkipUndoCheck:
                 End If
             End If
             If DiagramWS.GridSnapDrag = GoViewSnapStyle.After _
-                    Or DiagramWS.RENVEVIAPipeDrawStyle = RENVEVIADiagram.RENVEVIAPipeDrawStyleEnum.Isometric Then 'makes sure that the junction gets snap back if it should
+                    Or DiagramWS.AFTPipeDrawStyle = AFTDiagram.AFTPipeDrawStyleEnum.Isometric Then 'makes sure that the junction gets snap back if it should
                 JctObj(ToJctIndex).GoJunction.RENVEVIASnapToGrid(DiagramWS)
                 MoveJunctionOffAJunction(JctObj(ToJctIndex).GoJunction, DiagramWS, False)
             End If
@@ -637,7 +637,7 @@ SkipUndoCheck:
                 ToJctIndex = JctIndexFromTag(NewJunctionNumber)
 
             End If
-            If DiagramWS.GridSnapDrag = GoViewSnapStyle.After Or DiagramWS.RENVEVIAPipeDrawStyle = RENVEVIADiagram.RENVEVIAPipeDrawStyleEnum.Isometric Then 'makes sure that the junction gets snap back if it should
+            If DiagramWS.GridSnapDrag = GoViewSnapStyle.After Or DiagramWS.AFTPipeDrawStyle = AFTDiagram.AFTPipeDrawStyleEnum.Isometric Then 'makes sure that the junction gets snap back if it should
                 JctObj(ToJctIndex).GoJunction.RENVEVIASnapToGrid(DiagramWS)
             End If
         End If
@@ -677,7 +677,7 @@ SkipUndoCheck:
 #Region "Workspace View"
     'Application Does the Workspace View Scrolling ================================
     Public Sub SaveLastWorkspaceView(Optional ByRef UseScrollTag As Boolean = False)
-        Dim thisWorkspace As RENVEVIADiagram
+        Dim thisWorkspace As AFTDiagram
         thisWorkspace = DiagramWS
         If (thisWorkspace.LastDocPosition.Equals(thisWorkspace.DocPosition)) Then
         Else
@@ -693,7 +693,7 @@ SkipUndoCheck:
     ''' Returns to the view last recorded by SaveLastWorkspaceView or ClearLastView.
     ''' </summary>
     Public Sub RestoreLastWorkspaceView()
-        Dim thisWorkspace As RENVEVIADiagram = DiagramWS
+        Dim thisWorkspace As AFTDiagram = DiagramWS
 
         thisWorkspace.DocScale = thisWorkspace.LastDocScale
         thisWorkspace.DocPosition = thisWorkspace.LastDocPosition
@@ -703,7 +703,7 @@ SkipUndoCheck:
     ''' Makes the last view equal the current one, so a following restore leaves the view unchanged.
     ''' </summary>
     Public Sub ClearLastView()
-        Dim thisWorkspace As RENVEVIADiagram = DiagramWS
+        Dim thisWorkspace As AFTDiagram = DiagramWS
         thisWorkspace.LastDocScale = thisWorkspace.DocScale
         thisWorkspace.LastDocPosition = thisWorkspace.DocPosition
     End Sub

@@ -111,10 +111,10 @@ Partial Friend Class WorkspaceForm
                     droppedonJct = CType(obj, RENVEVIADiagramJunction)
                 End If
                 ' jct's own image always lies within its own bounds, so it is skipped.
-                If droppedonJct.AFTJunction Is jct.AFTJunction Then
+                If droppedonJct.RENVEVIAJunction Is jct.RENVEVIAJunction Then
                     Continue For
                 Else
-                    Return droppedonJct.AFTJunction
+                    Return droppedonJct.RENVEVIAJunction
 
                 End If
 

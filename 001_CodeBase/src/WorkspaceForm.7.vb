@@ -547,16 +547,16 @@ Partial Friend Class WorkspaceForm
                 PipeIdx = pipeObj.PipeIndex
                 IsPipe = True
             Case TypeOf gobjF Is RENVEVIADiagramJunction
-                Dim jctObj As CJctCommon = CType(gobjF, RENVEVIADiagramJunction).AFTJunction
+                Dim jctObj As CJctCommon = CType(gobjF, RENVEVIADiagramJunction).RENVEVIAJunction
                 JctIdx = jctObj.JctIndex
                 IsJct = True
             Case TypeOf gobjF Is AFTDiagramImage
-                Dim jctObj As CJctCommon = CType(gobjF.Parent, RENVEVIADiagramJunction).AFTJunction
+                Dim jctObj As CJctCommon = CType(gobjF.Parent, RENVEVIADiagramJunction).RENVEVIAJunction
                 JctIdx = jctObj.JctIndex
                 IsJct = True
             Case TypeOf gobjF Is AFTDiagramLabel
                 If TypeOf CType(gobjF, AFTDiagramLabel).ParentObj Is RENVEVIADiagramJunction Then
-                    Dim jctObj As CJctCommon = CType(CType(gobjF, AFTDiagramLabel).ParentObj, RENVEVIADiagramJunction).AFTJunction
+                    Dim jctObj As CJctCommon = CType(CType(gobjF, AFTDiagramLabel).ParentObj, RENVEVIADiagramJunction).RENVEVIAJunction
                     JctIdx = jctObj.JctIndex
                     IsJct = True
                 ElseIf TypeOf CType(gobjF, AFTDiagramLabel).ParentObj Is AFTDiagramPipe Then

@@ -53,7 +53,7 @@ Partial Class WorkspaceForm
         Me.lblSize = New System.Windows.Forms.Label
         Me.tbZoom = New System.Windows.Forms.TrackBar
         Me.Splitter1 = New System.Windows.Forms.Splitter
-        Me.DiagramWS = New RENVEVIADiagram
+        Me.DiagramWS = New AFTDiagram
         Me.RenveviaPanel1 = New AFTPanel
         Me.C1DockingTab1 = New C1.Win.C1Command.C1DockingTab
         Me.C1DockingTabPage1 = New C1.Win.C1Command.C1DockingTabPage
@@ -619,7 +619,7 @@ Partial Class WorkspaceForm
         'DiagramWS
         '
         Me.DiagramWS.RENVEVIALastSelection = Nothing
-        Me.DiagramWS.RENVEVIAPipeDrawStyle = RENVEVIADiagram.RENVEVIAPipeDrawStyleEnum.line
+        Me.DiagramWS.AFTPipeDrawStyle = AFTDiagram.AFTPipeDrawStyleEnum.line
         Me.DiagramWS.AllowCopy = False
         Me.DiagramWS.AllowDelete = False
         Me.DiagramWS.AllowDragOut = False

@@ -13,11 +13,11 @@ Partial Friend Class WorkspaceLayers_ColorMap_Form
     Friend WithEvents ToolStripSeparator1 As ToolStripSeparator
     Friend WithEvents ToolStripSeparator2 As ToolStripSeparator
     Friend WithEvents ToolStripSeparator3 As ToolStripSeparator
-    Public WithEvents TAB_ColorMap As CodeBase.RENVEVIATabPage
+    Public WithEvents TAB_ColorMap As CodeBase.AFTTabPage
     Public WithEvents _FRM_TabFolder_3 As System.Windows.Forms.Panel
     Public WithEvents GrpBoxAutoColorMap As System.Windows.Forms.GroupBox
     Public WithEvents CHK_Absolute As System.Windows.Forms.CheckBox
-    Public WithEvents CMB_Units As RENVEVIAUnitComboBox
+    Public WithEvents CMB_Units As AFTUnitComboBox
     Public WithEvents CMB_Parameter As AFTComboBox
     Public WithEvents LBL_Prameter As System.Windows.Forms.Label
     Public WithEvents LBL_Units As System.Windows.Forms.Label
@@ -25,12 +25,12 @@ Partial Friend Class WorkspaceLayers_ColorMap_Form
     Public WithEvents FRM_MapOptions As System.Windows.Forms.GroupBox
     Public WithEvents BTN_RemoveColor_ClearAll As System.Windows.Forms.Button
     Public WithEvents BTN_RemoveColor_RemoveSetting As System.Windows.Forms.Button
-    Public WithEvents TAB_ShowSelected As CodeBase.RENVEVIATabPage
+    Public WithEvents TAB_ShowSelected As CodeBase.AFTTabPage
     Public WithEvents _FRM_TabFolder_2 As System.Windows.Forms.Panel
     Public WithEvents FRA_ShowJcts As System.Windows.Forms.GroupBox
     Public WithEvents FRA_ShowPipes As System.Windows.Forms.GroupBox
     Public WithEvents LBL_InOutDescription_ShowSelected As System.Windows.Forms.Label
-    Public WithEvents TAB_GeneralDisplay As CodeBase.RENVEVIATabPage
+    Public WithEvents TAB_GeneralDisplay As CodeBase.AFTTabPage
     Public WithEvents _FRM_TabFolder_1 As System.Windows.Forms.Panel
     Public WithEvents FRM_TextOptions As System.Windows.Forms.GroupBox
     Public WithEvents FRM_Font As System.Windows.Forms.GroupBox
@@ -46,7 +46,7 @@ Partial Friend Class WorkspaceLayers_ColorMap_Form
     Public WithEvents FRM_NumberFormat As System.Windows.Forms.GroupBox
     Public WithEvents LBL_Digits As System.Windows.Forms.Label
     Public WithEvents LBL_InOutDescription_GeneralDisplay As System.Windows.Forms.Label
-    Public WithEvents TAB_DisplayParameters As CodeBase.RENVEVIATabPage
+    Public WithEvents TAB_DisplayParameters As CodeBase.AFTTabPage
     Public WithEvents _FRM_TabFolder_0 As System.Windows.Forms.Panel
     Public WithEvents CMB_NumberOfConditions As AFTComboBox
     Public WithEvents LabelNumberofConditions As System.Windows.Forms.Label

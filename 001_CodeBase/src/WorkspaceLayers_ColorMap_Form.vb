@@ -33,7 +33,7 @@ Partial Class WorkspaceLayers_ColorMap_Form
     Friend WithEvents lbl_ParameterUnits As Label
     Friend WithEvents CMB_AnimParameter As AFTComboBox
     Friend WithEvents LBL_Parameter As Label
-    Friend WithEvents CMB_ParameterUnits As RENVEVIAUnitComboBox
+    Friend WithEvents CMB_ParameterUnits As AFTUnitComboBox
     Friend WithEvents FRM_Data As GroupBox
     Friend WithEvents OPT_DataType_Minimum As RadioButton
     Friend WithEvents OPT_DataType_Maximum As RadioButton

@@ -19,11 +19,11 @@ Public Class WorkspacePrePaste
     Dim ColorCurrent As Color = Color.LightGreen
 
     ''' <summary>
-    ''' One hidden box per RENVEVIADiagramImage, in this node's local coordinates; only these boxes
+    ''' One hidden box per AFTDiagramImage, in this node's local coordinates; only these boxes
     ''' are tested against junctions.
     ''' </summary>
     Dim Boxes As New List(Of GoRectangle)
-    Dim RENVEVIAView As RENVEVIADiagram
+    Dim RENVEVIAView As AFTDiagram
 
     ''' <summary>
     ''' Left margin is Left mod cell width plus one cell, so the box edge lands on a grid line
@@ -69,8 +69,8 @@ Public Class WorkspacePrePaste
         RENVEVIAView = Selection.View
 
         ' Must run before reading RENVEVIABoundsSelectedAll, which holds the result.
-        RENVEVIAView.RENVEVIABoundsCompute(True)
-        RENVEVIABounds = RENVEVIAView.RENVEVIABoundsSelectedAll
+        RENVEVIAView.AFTBoundsCompute(True)
+        RENVEVIABounds = RENVEVIAView.AFTBoundsSelectedAll
 
         adjust = Selection.View.GridCellSize.Width / 16
 
@@ -87,15 +87,15 @@ Public Class WorkspacePrePaste
             ' Pipe labels are hidden only while the bitmap is taken, keeping them out of the
             ' silhouette; the loop after the capture shows them again.
             If TypeOf o Is AFTDiagramPipe Then
-                CType(o, AFTDiagramPipe).RENVEVIALabel.Visible = False
+                CType(o, AFTDiagramPipe).AFTLabel.Visible = False
             End If
 
-            If TypeOf o Is RENVEVIADiagramImage Then
+            If TypeOf o Is AFTDiagramImage Then
 
                 Dim Box As New GoRectangle()
-                Dim Node As RENVEVIADiagramImage
+                Dim Node As AFTDiagramImage
 
-                Node = CType(o, RENVEVIADiagramImage)
+                Node = CType(o, AFTDiagramImage)
 
                 Dim Center As PointF = Node.Center
 
@@ -127,7 +127,7 @@ Public Class WorkspacePrePaste
         For Each o As GoObject In Selection
 
             If TypeOf o Is AFTDiagramPipe Then
-                CType(o, AFTDiagramPipe).RENVEVIALabel.Visible = True
+                CType(o, AFTDiagramPipe).AFTLabel.Visible = True
             End If
 
         Next

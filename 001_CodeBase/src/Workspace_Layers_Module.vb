@@ -922,7 +922,7 @@ Module Workspace_Layers_Module
                 PipeObj(PipeIndex).GoPipe.ColorBlend = Nothing
                 PipeObj(PipeIndex).GoPipe.LayerThickness = -1
                 PipeObj(PipeIndex).GoPipe.VisibleInLayer = False
-                PipeObj(PipeIndex).GoPipe.RENVEVIALabel.Visible = False
+                PipeObj(PipeIndex).GoPipe.AFTLabel.Visible = False
             Next
 
             For JctIndex As Integer = 1 To MaxJctIndex
@@ -953,7 +953,7 @@ Module Workspace_Layers_Module
                         If PipeObj(tempnum).GoPipe.LayerColor.Equals(Color.Transparent) Then
                         Else
                             PipeObj(tempnum).GoPipe.VisibleInLayer = True
-                            PipeObj(tempnum).GoPipe.RENVEVIALabel.Visible = True
+                            PipeObj(tempnum).GoPipe.AFTLabel.Visible = True
                         End If
                     End If
                 ElseIf CombinedRow.ObjectType = objtypesEnum.objtypeJct Then
@@ -1559,9 +1559,9 @@ Module Workspace_Layers_Module
         LoadAnimationLegends(AnimationLayerID)
     End Sub
 
-    Friend WithEvents LBL_Title As New GoRENVEVIAText
-    Friend WithEvents LBL_Legend As New GoRENVEVIALegend
-    Friend WithEvents LBL_ColorMapLegend As New GoRENVEVIALegend
+    Friend WithEvents LBL_Title As New GoAFTText
+    Friend WithEvents LBL_Legend As New GoAFTLegend
+    Friend WithEvents LBL_ColorMapLegend As New GoAFTLegend
     Friend WithEvents LBL_AnimationLegend As New RENVEVIAAnimationScaleAnnotation
     Friend WithEvents lbl_AnimationTimeLegend As New RENVEVIAAnimationTimestepAnnotation
 
@@ -2124,25 +2124,25 @@ Module Workspace_Layers_Module
                 'the rest will start out invisible.
                 If InitializeObjsFromWS Then
                     For Each obj In FORMWorkspace.DiagramWS.Selection
-                        If TypeOf (obj) Is RENVEVIAView_Pipe Then
-                            Dim tempRENVEVIAViewPipe As RENVEVIAView_Pipe = CType(obj, RENVEVIAView_Pipe)
+                        If TypeOf (obj) Is AFTDiagramPipe Then
+                            Dim tempRENVEVIAViewPipe As AFTDiagramPipe = CType(obj, AFTDiagramPipe)
                             ' The filter matches the tag on any type because pipe, junction and
                             ' annotation tags can share numbers. The type is checked inside the
                             ' loop.
-                            Dim CheckLayerObject = WorkspaceLayersDS.LayerObject.Select("LayerObjectTag = " & tempRENVEVIAViewPipe.RENVEVIAPipe.Number & " AND LayerID = " & NewLayer.LayerID)
+                            Dim CheckLayerObject = WorkspaceLayersDS.LayerObject.Select("LayerObjectTag = " & tempRENVEVIAViewPipe.AFTPipe.Number & " AND LayerID = " & NewLayer.LayerID)
                             For Each LayerObject As Workspace_Layers_DS.LayerObjectRow In CheckLayerObject
                                 If LayerObject.LayerObjectType = objtypesEnum.objtypePipe Then
                                     LayerObject.Visible = True
                                 End If
                             Next
-                        ElseIf TypeOf (obj) Is RENVEVIAView_Junction Or TypeOf (obj) Is RENVEVIADiagramImage Then 'This condition happens when the actual image is selected on the workspace
-                            Dim tempRENVEVIAViewJct As RENVEVIAView_Junction
-                            If TypeOf (obj) Is RENVEVIAView_Junction Then
-                                tempRENVEVIAViewJct = CType(obj, RENVEVIAView_Junction)
+                        ElseIf TypeOf (obj) Is RENVEVIADiagramJunction Or TypeOf (obj) Is AFTDiagramImage Then 'This condition happens when the actual image is selected on the workspace
+                            Dim tempRENVEVIAViewJct As RENVEVIADiagramJunction
+                            If TypeOf (obj) Is RENVEVIADiagramJunction Then
+                                tempRENVEVIAViewJct = CType(obj, RENVEVIADiagramJunction)
                             Else
                                 ' Selecting a junction's image yields the image object, whose
                                 ' parent is the junction view.
-                                tempRENVEVIAViewJct = CType(CType(obj, RENVEVIADiagramImage).Parent, RENVEVIAView_Junction)
+                                tempRENVEVIAViewJct = CType(CType(obj, AFTDiagramImage).Parent, RENVEVIADiagramJunction)
                             End If
                             Dim CheckLayerObject = WorkspaceLayersDS.LayerObject.Select("LayerObjectTag = " & tempRENVEVIAViewJct.RENVEVIAJunction.Number & " AND LayerID = " & NewLayer.LayerID)
                             For Each LayerObject As Workspace_Layers_DS.LayerObjectRow In CheckLayerObject
@@ -2150,9 +2150,9 @@ Module Workspace_Layers_Module
                                     LayerObject.Visible = True
                                 End If
                             Next
-                        ElseIf TypeOf (obj) Is RENVEVIAView_Annotation Then
-                            Dim tempRENVEVIAAnnot As RENVEVIAView_Annotation = CType(obj, RENVEVIAView_Annotation)
-                            Dim CheckLayerObject = WorkspaceLayersDS.LayerObject.Select("LayerObjectTag = " & tempRENVEVIAAnnot.RENVEVIAAnnotation.ID & " AND LayerID = " & NewLayer.LayerID)
+                        ElseIf TypeOf (obj) Is AFTDiagramAnnotation Then
+                            Dim tempRENVEVIAAnnot As AFTDiagramAnnotation = CType(obj, AFTDiagramAnnotation)
+                            Dim CheckLayerObject = WorkspaceLayersDS.LayerObject.Select("LayerObjectTag = " & tempRENVEVIAAnnot.AFTAnnotation.ID & " AND LayerID = " & NewLayer.LayerID)
                             For Each LayerObject As Workspace_Layers_DS.LayerObjectRow In CheckLayerObject
                                 If LayerObject.LayerObjectType = objtypesEnum.objtypeAnnotation Then
                                     LayerObject.Visible = True

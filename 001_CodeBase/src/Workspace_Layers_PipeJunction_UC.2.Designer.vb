@@ -17,7 +17,7 @@ Partial Class Workspace_Layers_PipeJunction_UC
     Friend WithEvents tb_JctsNone As System.Windows.Forms.ToolStripButton
     Friend WithEvents tb_JunctionsSpecial As System.Windows.Forms.ToolStripButton
     Friend WithEvents tb_PipesNone As System.Windows.Forms.ToolStripButton
-    Public WithEvents tab_PipesAndJunctions As RENVEVIATabPage
+    Public WithEvents tab_PipesAndJunctions As AFTTabPage
     Public WithEvents pnl_PipesAndJcts As System.Windows.Forms.Panel
     Public WithEvents FRM_EventTab_FirstEvent As System.Windows.Forms.Panel
     Friend WithEvents tb_JctsInvert As System.Windows.Forms.ToolStripButton

@@ -44,7 +44,7 @@ Partial Class Workspace_Layers_PipeJunction_UC
     Friend WithEvents tb_DefaultsJctRENVEVIA As ToolStripMenuItem
     Friend WithEvents tb_DefaultsPipeLayer As ToolStripMenuItem
     Friend WithEvents tb_DefaultsJctLayer As ToolStripMenuItem
-    Friend WithEvents btn_Defaults As RENVEVIAButtonSplit
+    Friend WithEvents btn_Defaults As AFTButtonSplit
     Friend WithEvents mDefaults As ContextMenuStrip
     Friend WithEvents m_DefaultsUser As ToolStripMenuItem
     Friend WithEvents m_DefaultsRENVEVIA As ToolStripMenuItem

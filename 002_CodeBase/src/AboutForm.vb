@@ -5,7 +5,7 @@ Friend Class AboutForm
 
     Private Sub AboutForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
-        Common.SetFonts(Me)
+        CommonControls.SetFonts(Me)
 
         'this is the caption of the form
         Me.Text = "About " & AFTAppName

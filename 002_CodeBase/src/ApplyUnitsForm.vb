@@ -5,7 +5,7 @@ Friend Class ApplyUnitsForm
 
     Private Sub ApplyUnitsForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
-        Common.SetFonts(Me)
+        CommonControls.SetFonts(Me)
 
     End Sub
 
@@ -29,19 +29,19 @@ Friend Class ApplyUnitsForm
 
         ' The first argument picks the action: -1 for All, 0 for None and 1 for Invert, matching
         ' the button captions.
-        Common.ListSelect(-1, Me.LST_Units, True)
+        CommonControls.ListSelect(-1, Me.LST_Units, True)
 
     End Sub
 
     Private Sub BTN_SelectNone_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTN_SelectNone.Click
 
-        Common.ListSelect(0, Me.LST_Units, True)
+        CommonControls.ListSelect(0, Me.LST_Units, True)
 
     End Sub
 
     Private Sub BTN_SelectInvert_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTN_SelectInvert.Click
 
-        Common.ListSelect(1, Me.LST_Units, True)
+        CommonControls.ListSelect(1, Me.LST_Units, True)
 
     End Sub
 

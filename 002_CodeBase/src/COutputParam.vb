@@ -347,7 +347,7 @@ Imports VB = Microsoft.VisualBasic
 
             If EXE_Mode Then On Error Resume Next
 
-            Common.SplitTextInTwo(mvarHeaderText, Text1, Text2)
+            CommonStrings.SplitTextInTwo(mvarHeaderText, Text1, Text2)
 
             ' A heading that did not split is moved to the second line so it sits directly above
             ' the units. For example, "Density" with "kg/m3" gives "", "Density" and "(kg/m3)" on

@@ -1320,7 +1320,7 @@ Module CPViewWork
 
   End Function
 
-  Private Sub CalculateOutput_SinglePoint(ByVal FluidType As Fluid.FluidTypes, ByVal Property1Type As propertyEnum, ByVal Property1Value As Double, _
+  Friend Sub CalculateOutput_SinglePoint(ByVal FluidType As Fluid.FluidTypes, ByVal Property1Type As propertyEnum, ByVal Property1Value As Double, _
        ByVal Property1Units As String, ByVal Property2Type As propertyEnum, ByVal Property2Value As Double, _
        ByVal Property2Units As String, ByRef CancelOp As Boolean)
     Dim IRNumber As Long
@@ -1363,7 +1363,7 @@ Module CPViewWork
 
   End Sub
 
-  Private Sub CalculateOutput_TwoPoints(ByVal FluidType As Fluid.FluidTypes, ByVal Property1Type As propertyEnum, ByVal Property1Value1 As Double, _
+  Friend Sub CalculateOutput_TwoPoints(ByVal FluidType As Fluid.FluidTypes, ByVal Property1Type As propertyEnum, ByVal Property1Value1 As Double, _
       ByVal Property1Value2 As Double, ByVal Property1Units As String, ByVal Property2Type As propertyEnum, _
       ByVal Property2Value1 As Double, ByVal Property2Value2 As Double, _
       ByVal Property2Units As String, ByRef CancelOp As Boolean)
@@ -1476,7 +1476,7 @@ Module CPViewWork
 
   End Sub
 
-  Private Sub CalculateOutput_Range(ByVal FluidType As Fluid.FluidTypes, ByVal Property1Type As propertyEnum, _
+  Friend Sub CalculateOutput_Range(ByVal FluidType As Fluid.FluidTypes, ByVal Property1Type As propertyEnum, _
         ByVal Property1Value As Double, ByVal Property1Units As String, ByVal Property2Type As propertyEnum, _
         ByVal Property2Start As Double, ByVal Property2Units As String, ByRef CancelOp As Boolean)
     Dim IRNumber As Long

@@ -57,7 +57,7 @@ Friend Class CancelForm
         PrimeLabel = ""
         NumFormLoad = 0
         FormUsage = formusageEnum.formusageStandardModeless
-        Common.SetFonts(Me)
+        CommonControls.SetFonts(Me)
     End Sub
 
 End Class

@@ -42,22 +42,22 @@ Friend Module CopyControl
         Dim TokenMessage As String = ""
 
         If GlobalMod.GeneralDebugFlag = GlobalMod.gendebugEnum.gendebugModelRun Then
-            GlobalMod.WriteDebugLineToFile("Checking Chempak protection", 0, "", 1, 0)
+            CommonFiles.WriteDebugLineToFile("Checking Chempak protection", 0, "", 1, 0)
         End If
 
         'make sure access to Chempak folder on Win2000 is OK.
         Try
             If GlobalMod.GeneralDebugFlag = GlobalMod.gendebugEnum.gendebugCPLoad Then
-                GlobalMod.WriteDebugLineToFile("In CheckChempakAvailability, building data path", 0, "", 1, 0)
+                CommonFiles.WriteDebugLineToFile("In CheckChempakAvailability, building data path", 0, "", 1, 0)
             End If
             DirectoryPath = GlobalMod.PathObj(GlobalMod.pathTypeEnum.pathChempak).CurrentPath
             VersionFileName = "cp_ver.txt"
-            ChempakVersionPath = Common.BuildFilePath(VersionFileName, 99, GlobalMod.pathTypeEnum.pathChempak)
+            ChempakVersionPath = CommonFiles.BuildFilePath(VersionFileName, 99, GlobalMod.pathTypeEnum.pathChempak)
             If GlobalMod.GeneralDebugFlag = GlobalMod.gendebugEnum.gendebugCPLoad Then
-                GlobalMod.WriteDebugLineToFile("Directory path = " & DirectoryPath, 0, "", 1, 0)
+                CommonFiles.WriteDebugLineToFile("Directory path = " & DirectoryPath, 0, "", 1, 0)
             End If
             If GlobalMod.GeneralDebugFlag = GlobalMod.gendebugEnum.gendebugCPLoad Then
-                GlobalMod.WriteDebugLineToFile("File path = " & ChempakVersionPath, 0, "", 1, 0)
+                CommonFiles.WriteDebugLineToFile("File path = " & ChempakVersionPath, 0, "", 1, 0)
             End If
             ' The three branches share the same recovery advice but name either the folder or the
             ' version file, so the user knows which one is missing.
@@ -68,7 +68,7 @@ Friend Module CopyControl
                 MsgBox(Msg, MsgBoxStyle.Exclamation, GlobalMod.AFTAppName)
                 GlobalMod.ChempakStatus = 0
                 If GlobalMod.GeneralDebugFlag = GlobalMod.gendebugEnum.gendebugCPLoad Then
-                    GlobalMod.WriteDebugLineToFile("Msg = " & Msg, 0, "", 1, 0)
+                    CommonFiles.WriteDebugLineToFile("Msg = " & Msg, 0, "", 1, 0)
                 End If
                 Exit Sub
             ElseIf Not (Directory.Exists(DirectoryPath)) Then
@@ -78,7 +78,7 @@ Friend Module CopyControl
                 MsgBox(Msg, MsgBoxStyle.Exclamation, GlobalMod.AFTAppName)
                 GlobalMod.ChempakStatus = 0
                 If GlobalMod.GeneralDebugFlag = GlobalMod.gendebugEnum.gendebugCPLoad Then
-                    GlobalMod.WriteDebugLineToFile("Msg = " & Msg, 0, "", 1, 0)
+                    CommonFiles.WriteDebugLineToFile("Msg = " & Msg, 0, "", 1, 0)
                 End If
                 Exit Sub
             ElseIf Not (File.Exists(ChempakVersionPath)) Then
@@ -88,7 +88,7 @@ Friend Module CopyControl
                 MsgBox(Msg, MsgBoxStyle.Exclamation, GlobalMod.AFTAppName)
                 GlobalMod.ChempakStatus = 0
                 If GlobalMod.GeneralDebugFlag = GlobalMod.gendebugEnum.gendebugCPLoad Then
-                    GlobalMod.WriteDebugLineToFile("Msg = " & Msg, 0, "", 1, 0)
+                    CommonFiles.WriteDebugLineToFile("Msg = " & Msg, 0, "", 1, 0)
                 End If
                 Exit Sub
             End If
@@ -102,7 +102,7 @@ Friend Module CopyControl
             MsgBox(Msg, MsgBoxStyle.Exclamation, GlobalMod.AFTAppName)
             GlobalMod.ChempakStatus = 0
             If GlobalMod.GeneralDebugFlag = GlobalMod.gendebugEnum.gendebugCPLoad Then
-                GlobalMod.WriteDebugLineToFile("Msg = " & Msg, 0, "", 1, 0)
+                CommonFiles.WriteDebugLineToFile("Msg = " & Msg, 0, "", 1, 0)
             End If
             Exit Sub
         End Try
@@ -133,7 +133,7 @@ Friend Module CopyControl
             End If
             MsgBox(Msg, MsgBoxStyle.Exclamation, GlobalMod.AFTAppName)
             If GlobalMod.GeneralDebugFlag = GlobalMod.gendebugEnum.gendebugCPLoad Then
-                GlobalMod.WriteDebugLineToFile("Failed getting protection:" & Msg, 0, "", 1, 0)
+                CommonFiles.WriteDebugLineToFile("Failed getting protection:" & Msg, 0, "", 1, 0)
             End If
         End If  'ChempakStatus
 
@@ -200,7 +200,7 @@ TryAgain:
             If Not GlobalMod.PathObj(GlobalMod.pathTypeEnum.pathDebugFile) Is Nothing Then
                 GlobalMod.PathObj(GlobalMod.pathTypeEnum.pathDebugFile).DebugFileNum = tokenHandle
             End If
-            FileOpen(tokenHandle, Common.BuildFilePath("Token.dbg", 1, 0), OpenMode.Append)
+            FileOpen(tokenHandle, CommonFiles.BuildFilePath("Token.dbg", 1, 0), OpenMode.Append)
             PrintLine(tokenHandle, "Section Written: " & Now())
             PrintLine(tokenHandle, "===== Checking Chempak protection =====")
             PrintLine(tokenHandle, "  CP Chk Type = " & CStr(GlobalMod.ChempakProtectionCheckType))
@@ -255,12 +255,12 @@ TryAgain:
         ' On a seminar install, seminar protection replaces whatever the key checks found, but
         ' only while AppRD is not later than SemRD. Both values are compared as longs.
         If GlobalMod.SeminarInstall = True And GlobalMod.ProtectionMode = GlobalMod.protectmodeEnum.protectmodeSeminar Then
-            If Common.CLong(GlobalMod.AppRD, False) <= Common.CLong(GlobalMod.SemRD, False) Then
+            If CommonNumbers.CLong(GlobalMod.AppRD, False) <= CommonNumbers.CLong(GlobalMod.SemRD, False) Then
                 LocProtectionMode = GlobalMod.protectmodeEnum.protectmodeSeminar
             End If
             If GlobalMod.DebugTokens Then
                 tokenHandle = FreeFile()
-                FileOpen(tokenHandle, Common.BuildFilePath("Token.dbg", 1, 0), OpenMode.Append)
+                FileOpen(tokenHandle, CommonFiles.BuildFilePath("Token.dbg", 1, 0), OpenMode.Append)
                 PrintLine(tokenHandle, "  CP ProType  = " & CStr(LocProtectionMode))
                 FileClose(tokenHandle)
             End If
@@ -278,7 +278,7 @@ TryAgain:
             GlobalMod.ChempakProtectionMode = GlobalMod.protectmodeEnum.protectmodeNoProtection
             If GlobalMod.DebugTokens Then
                 tokenHandle = FreeFile()
-                FileOpen(tokenHandle, Common.BuildFilePath("Token.dbg", 1, 0), OpenMode.Append)
+                FileOpen(tokenHandle, CommonFiles.BuildFilePath("Token.dbg", 1, 0), OpenMode.Append)
                 PrintLine(tokenHandle, "  ***** Rechecking all protection types for Chempak Data *****")
                 FileClose(tokenHandle)
             End If
@@ -295,7 +295,7 @@ TryAgain:
             ReturnMessage = ""
             If GlobalMod.DebugTokens Then
                 tokenHandle = FreeFile()
-                FileOpen(tokenHandle, Common.BuildFilePath("Token.dbg", 1, 0), OpenMode.Append)
+                FileOpen(tokenHandle, CommonFiles.BuildFilePath("Token.dbg", 1, 0), OpenMode.Append)
                 PrintLine(tokenHandle, "  CP Chk Type = " & CStr(GlobalMod.ChempakProtectionCheckType))
                 PrintLine(tokenHandle, "  CP Status   = " & CStr(GlobalMod.ChempakStatus))
                 FileClose(tokenHandle)
@@ -367,7 +367,7 @@ TryAgain:
             tokenHandle = FreeFile()
             ' Output mode truncates Token.dbg, so each first check starts a fresh trace. The other
             ' CheckTypes append to it.
-            FileOpen(tokenHandle, Common.BuildFilePath("Token.dbg", 1, 0), OpenMode.Output)
+            FileOpen(tokenHandle, CommonFiles.BuildFilePath("Token.dbg", 1, 0), OpenMode.Output)
             PrintLine(tokenHandle, "File Created: " & CStr(Now()))
             PrintLine(tokenHandle, "===== Initial Information =====")
             PrintLine(tokenHandle, "  ProChk Type = " & CStr(GlobalMod.ProtectionCheckType))
@@ -377,11 +377,11 @@ TryAgain:
             PrintLine(tokenHandle, "  CheckType   = " & CStr(CheckType))
         ElseIf GlobalMod.DebugTokens And CheckType = 1 Then
             tokenHandle = FreeFile()
-            FileOpen(tokenHandle, Common.BuildFilePath("Token.dbg", 1, 0), OpenMode.Append)
+            FileOpen(tokenHandle, CommonFiles.BuildFilePath("Token.dbg", 1, 0), OpenMode.Append)
             PrintLine(tokenHandle, "Section Written: " & CStr(Now()))
         ElseIf GlobalMod.DebugTokens And CheckType = 2 Then
             tokenHandle = FreeFile()
-            FileOpen(tokenHandle, Common.BuildFilePath("Token.dbg", 1, 0), OpenMode.Append)
+            FileOpen(tokenHandle, CommonFiles.BuildFilePath("Token.dbg", 1, 0), OpenMode.Append)
             PrintLine(tokenHandle, "Section Written: " & CStr(Now()))
             PrintLine(tokenHandle, "===== Initial Information =====")
             PrintLine(tokenHandle, "  ProChk Type = " & CStr(GlobalMod.ProtectionCheckType))
@@ -414,7 +414,7 @@ TryAgain:
         '-------------------------------------------------------
         If GlobalMod.DebugTokens Then
             tokenHandle = FreeFile()
-            FileOpen(tokenHandle, Common.BuildFilePath("Token.dbg", 1, 0), OpenMode.Append)
+            FileOpen(tokenHandle, CommonFiles.BuildFilePath("Token.dbg", 1, 0), OpenMode.Append)
             PrintLine(tokenHandle, "  Starting to look for USB Key")
             FileClose(tokenHandle)
         End If
@@ -432,18 +432,18 @@ TryAgain:
                 Else
                     ' Without the interop assembly, LogIntoUSBKey is not called. CheckStatus keeps
                     ' its default 0 (cccheckNoDLLFile), so the mode falls to none just below.
-                    If Not (Common.FileExists(Common.BuildFilePath("Interop.AKSHASP.dll", 1, 0))) Then
+                    If Not (CommonFiles.FileExists(CommonFiles.BuildFilePath("Interop.AKSHASP.dll", 1, 0))) Then
                         If GlobalMod.DebugTokens Then
                             tokenHandle = FreeFile()
-                            FileOpen(tokenHandle, Common.BuildFilePath("Token.dbg", 1, 0), OpenMode.Append)
+                            FileOpen(tokenHandle, CommonFiles.BuildFilePath("Token.dbg", 1, 0), OpenMode.Append)
                             PrintLine(tokenHandle, "  File Not Found: Interop.AKSHASP.dll")
                             FileClose(tokenHandle)
                         End If
                     Else
                         If GlobalMod.DebugTokens Then
                             tokenHandle = FreeFile()
-                            FileOpen(tokenHandle, Common.BuildFilePath("Token.dbg", 1, 0), OpenMode.Append)
-                            PrintLine(tokenHandle, "  File OK: Interop.AKSHASP.dll " & CStr(File.GetCreationTime(Common.BuildFilePath("Interop.AKSHASP.dll", 1, 0))))
+                            FileOpen(tokenHandle, CommonFiles.BuildFilePath("Token.dbg", 1, 0), OpenMode.Append)
+                            PrintLine(tokenHandle, "  File OK: Interop.AKSHASP.dll " & CStr(File.GetCreationTime(CommonFiles.BuildFilePath("Interop.AKSHASP.dll", 1, 0))))
                             FileClose(tokenHandle)
                         End If
                         USBKeyMod.LogIntoUSBKey(CheckType, USBKeyMod.aftHASPProdNumEnum.aftHASPProdNumChempakData, AppProtectionDescription, CheckStatus, ErrorNumber, LoginInfo, UsersLoggedIn, AppProtectionID, GetUSBKeyInfo)
@@ -463,7 +463,7 @@ TryAgain:
         '-------------------------------------------------------
         If GlobalMod.DebugTokens Then
             tokenHandle = FreeFile()
-            FileOpen(tokenHandle, Common.BuildFilePath("Token.dbg", 1, 0), OpenMode.Append)
+            FileOpen(tokenHandle, CommonFiles.BuildFilePath("Token.dbg", 1, 0), OpenMode.Append)
             PrintLine(tokenHandle, "  Starting to look for Crypkey")
             FileClose(tokenHandle)
         End If
@@ -476,11 +476,11 @@ TryAgain:
                     'do not check token because CheckTokenOnlyAtStart is set and this isn't the first check
                     'DoNothing
                 Else
-                    Dim cypPath As String = Common.BuildFilePath("Interop.CrypKeyCOM7Lib.dll", 1, 0)
-                    If Not (Common.FileExists(cypPath)) Then
+                    Dim cypPath As String = CommonFiles.BuildFilePath("Interop.CrypKeyCOM7Lib.dll", 1, 0)
+                    If Not (CommonFiles.FileExists(cypPath)) Then
                         If GlobalMod.DebugTokens Then
                             tokenHandle = FreeFile()
-                            FileOpen(tokenHandle, Common.BuildFilePath("Token.dbg", 1, 0), OpenMode.Append)
+                            FileOpen(tokenHandle, CommonFiles.BuildFilePath("Token.dbg", 1, 0), OpenMode.Append)
                             PrintLine(tokenHandle, "  File Not Found: Interop.CrypKeyCOM7Lib.dll")
                             FileClose(tokenHandle)
                         End If
@@ -511,7 +511,7 @@ TryAgain:
         '-------------------------------------------------------
         If GlobalMod.DebugTokens Then
             tokenHandle = FreeFile()
-            FileOpen(tokenHandle, Common.BuildFilePath("Token.dbg", 1, 0), OpenMode.Append)
+            FileOpen(tokenHandle, CommonFiles.BuildFilePath("Token.dbg", 1, 0), OpenMode.Append)
             PrintLine(tokenHandle, "  Starting to look for eLicense")
             FileClose(tokenHandle)
         End If
@@ -539,7 +539,7 @@ TryAgain:
             GlobalMod.ProtectionCheckType = GlobalMod.protectmodeEnum.protectmodeNoProtection
             If GlobalMod.DebugTokens Then
                 tokenHandle = FreeFile()
-                FileOpen(tokenHandle, Common.BuildFilePath("Token.dbg", 1, 0), OpenMode.Append)
+                FileOpen(tokenHandle, CommonFiles.BuildFilePath("Token.dbg", 1, 0), OpenMode.Append)
                 PrintLine(tokenHandle, "  ***** Rechecking all protection types *****")
                 FileClose(tokenHandle)
             End If
@@ -708,7 +708,7 @@ TryAgain:
                     ' This loops until the utility is started or the user gives up. Cancelling the
                     ' file dialog asks the Yes/No/Cancel question again.
                     Do
-                        If Common.FileExists(strCKMUFullPath) Then
+                        If CommonFiles.FileExists(strCKMUFullPath) Then
                             Call Shell(strCKMUFullPath & " /D " & GlobalMod.AppDir, AppWinStyle.MinimizedFocus, False)
                             Call IOFiles.Quit(True, True)
                             Exit Do
@@ -853,19 +853,19 @@ TryAgain:
             Select Case InfoType
                 Case 1
                     .Text = "Token Diagnostics"
-                    Common.AddStringArrayToListBox(.LST_Info, TokenMessage, True)
+                    CommonControls.AddStringArrayToListBox(.LST_Info, TokenMessage, True)
                 Case 2
                     .Text = "CrypKey Diagnostics"
-                    Common.AddStringArrayToListBox(.LST_Info, TokenMessage, True)
+                    CommonControls.AddStringArrayToListBox(.LST_Info, TokenMessage, True)
                 Case 3
                     .Text = "Parallel Port Hardware Key Diagnostics"
-                    Common.AddStringArrayToListBox(.LST_Info, TokenMessage, True)
+                    CommonControls.AddStringArrayToListBox(.LST_Info, TokenMessage, True)
                 Case 4
                     .Text = "Network Hardware Key Diagnostics"
-                    Common.AddStringArrayToListBox(.LST_Info, TokenMessage, True)
+                    CommonControls.AddStringArrayToListBox(.LST_Info, TokenMessage, True)
                 Case 5
                     .Text = "eLicense Diagnostics"
-                    Common.AddStringArrayToListBox(.LST_Info, TokenMessage, True)
+                    CommonControls.AddStringArrayToListBox(.LST_Info, TokenMessage, True)
                 Case Else
                     .Text = "Undefined Info Type"
             End Select

@@ -41,8 +41,6 @@ Module GlobalMod
 
     Friend MainForm As CPViewMain
     Friend FoundLicFile As Boolean
-    Friend LoadingForm As CancelForm
-
     Friend PathObj() As CPathObj
     ''' <summary>
     ''' Path codes are neither contiguous nor in value order. 3 and 7 are unused here, and OTHER_DIR
@@ -56,18 +54,6 @@ Module GlobalMod
     Friend Const CPLOG_DIR = 6
 
     ''' <summary>
-    ''' Root codes for BuildFilePath; the values are those of the path codes above.
-    ''' </summary>
-    Friend Enum PathsEnum
-        AppDirPath = APP_DIR
-        CurrentDirPath = CUR_DIR
-        SystemDirPath = SYS_DIR
-        DataDirPath = LOG_DIR
-        UserAppDataRoot = APP_DATA_DIR
-        Special = OTHER_DIR
-    End Enum
-
-    ''' <summary>
     ''' PathObj slots: 0 is the token (debug) slot, 4 the Chempak data folder and 6 the CrypKey
     ''' folder, the slots SetupGlobalPaths fills.
     ''' </summary>
@@ -77,18 +63,15 @@ Module GlobalMod
         pathFolderBase = 6
     End Enum
 
-    Friend ChempakFileData As Dictionary(Of String, List(Of Object))
     Friend WorkingFluidObj As New CFluid
 
     Friend ProjectName As String
     Friend ProjectPathName As String
     Friend GraphForm As GraphPropertiesForm
     Friend AppName As String
-    Friend AppVer As String
     Friend AppNameVer As String
     Friend AFTAppName As String
     Friend AFTAppNameVer As String
-    Friend AppDir As String
     Friend StandaloneName As String
     Friend StandaloneNameVer As String
 
@@ -114,12 +97,6 @@ Module GlobalMod
     'Version information
     Friend AppVersion As String
     Friend VersionDate As String
-
-    ''' <summary>
-    ''' False turns off the user's Control Panel overrides, so formatting through this object is
-    ''' identical on every machine.
-    ''' </summary>
-    Friend CultureInfoObj As CultureInfo = New CultureInfo("en-US", False)
 
 
     Friend DebugTokens As Boolean
@@ -207,8 +184,6 @@ Module GlobalMod
     Friend Const SM_CXFRAME As Long = 32
 
     Friend Const SM_CYFRAME As Long = 33
-
-    Friend MixtureBasis As Integer
 
     'Create enumerated types for Module Type (this way any update to all products is easier!
     Friend Enum ModuleEnum
@@ -530,159 +505,15 @@ Module GlobalMod
 
     Friend Const PVProtectionKey = "YOUR_PROTECTION_KEY"     'Change this to another string for other software PsimPV, Arrow, StmCalc, etc.
 
-#Region "ANSIString Functions"
-
-    ''' <summary>
-    ''' Convert.ToByte throws OverflowException for any character above code 255.
-    ''' </summary>
-    Friend Function AscB(ByVal value As Char) As Byte
-        Return Convert.ToByte(value)
-    End Function
-
-#End Region
-
-#Region "Path Manipulations"
-    'So that we don't need to suport the Scripting Associated MS-Office DLLs,
-    'we need to develop our own function for getting the basename, dirname and
-    'basename for the purposes of displying the Files in the List Box.  Here
-    'we need to be able to parse Windows-like files using either a back-slash,
-    'forward-slash or colon like path and gather the base-name and directory
-
-    ''' <summary>Obtains the Short Name and Folder Name from the File parameter</summary>
-    ''' <param name="FullPath">The file name</param>
-    ''' <returns>Only the filename portion of the string passed in </returns> 
-    Friend Function GetFileNameOnly(ByRef FullPath As String) As String
-        Dim ChrPos As Integer, FileLen As Integer
-        Dim TempFile As String, LastIndex As Integer
-
-        FileLen = Len(FullPath)
-        ' Empty or single-character input is returned unchanged without scanning.
-        If FileLen <= 1 Then
-            GetFileNameOnly = FullPath
-            Exit Function
-        End If
-
-        'first remove all but file name
-        LastIndex = 0
-        ' The scan starts one short of the end, so the last character is never treated as a
-        ' separator; "C:\dir\" returns "dir\". Only backslash and colon split the path.
-        For ChrPos = FileLen - 1 To 1 Step -1
-            If Mid(FullPath, ChrPos, 1) = "\" Or Mid(FullPath, ChrPos, 1) = ":" Then
-                LastIndex = ChrPos
-                Exit For
-            End If
-        Next
-        ' LastIndex is the position of the last separator, or 0 if there is none. "C:\a\b.txt" (10
-        ' chars, separator at 5) keeps the right 5 chars, "b.txt". A name with no separator comes
-        ' back whole.
-        GetFileNameOnly = Right(FullPath, FileLen - LastIndex)
-
-    End Function
-    ''' <summary>Obtains the Path leaving of the filename from the FullPath File parameter</summary>
-    ''' <param name="FullPath">The file name</param>
-    ''' <returns>The drive and path string</returns> 
-    Friend Function GetFolderPathOnly(ByRef FullPath As String) As String
-
-        Dim FilePart As String
-        Dim FolderPart As String
-
-        FilePart = GetFileNameOnly(FullPath)
-        ' The folder is whatever precedes the file name. "C:\a\b.txt" gives "C:\a\", then "C:\a"
-        ' after one trailing backslash is removed; "C:b.txt" gives "C:".
-        FolderPart = Left(FullPath, Len(FullPath) - Len(FilePart))
-        If Right(FolderPart, 1) = "\" Then
-            FolderPart = Left(FolderPart, Len(FolderPart) - 1)
-        End If
-
-        Return FolderPart
-
-    End Function
-
-#End Region
-
-#Region "File Logging Code"
-
-    ''' <summary>
-    ''' Writes one timestamped line, "time &lt;-&gt; text", to a debug file. When EXE_Mode is set,
-    ''' errors are skipped rather than raised, so a failed open or write silently drops the line.
-    ''' </summary>
-    Friend Sub WriteDebugLineToFile(ByRef DebugLine As String, ByVal FileNum As Integer, _
-                                    Optional ByRef FileName As String = "", Optional ByRef PathType As Integer = 1, Optional ByVal WriteToLogFile As Integer = 0)
-
-
-        'This sub used to open, write and then close a debug file, but that could
-        'slow down the program, so now we make sure we leave the file open until
-        'the program closes
-
-        If EXE_Mode Then On Error Resume Next
-
-        ' DoClose is set only when this call opened the file itself. A nonzero FileNum from the
-        ' caller is written to and left open for the caller to close. FileNum is ByVal, so a
-        ' number chosen here never reaches the caller.
-        Dim DoClose As Boolean = False
-
-        ' Only modes 0 and 2 write anything; every other value makes the call do nothing.
-        If CInt(WriteToLogFile) = 0 Or CInt(WriteToLogFile) = 2 Then
-            If FileNum = 0 Then
-                'Get a free file number and set a flag that file is open
-                FileNum = FreeFile()
-
-                Dim TempPath As String
-                If FileName = "" Then
-                    ' With no file name, the default log goes to the folder chosen by PathType,
-                    ' which defaults to 1, the APP_DIR code.
-                    TempPath = BuildFilePath("GeneralDebugFile.txt", CInt(PathType), 0)
-                Else
-                    TempPath = BuildFilePath(CStr(FileName), PathType, 0)
-                End If
-
-                'Open the debug file for later writing.  We pass a path object here
-                'so we can try the INI, beginning directory, etc. path codes
-                FileOpen(FileNum, TempPath, OpenMode.Append) 'No need to print extra date/time as WriteDebugLineToFile always adds this   Now() & " <-> ")
-                ' A file opened here is closed again before returning; Append mode keeps earlier
-                ' entries across calls.
-                DoClose = True
-            End If
-
-            ' Now() is formatted with the current culture, so timestamps vary with the user's
-            ' regional settings.
-            Dim tempStr As String = CStr(Now()) + " <-> " + DebugLine
-            PrintLine(CInt(FileNum), tempStr)
-
-            If DoClose = True Then
-                FileClose(FileNum)
-            End If
-        End If
-
-    End Sub
-
-#End Region
-
-
 #Region "String Parse Operators"
 
     Friend Const WM_USER = &H400
-
-    ''' <summary>
-    ''' Written in decimal, not as offsets from WM_USER: 402 is &amp;H192 and 404 is &amp;H194.
-    ''' </summary>
-    Friend Const LB_SETTABSTOPS = 402
 
     Friend Const LB_SETHORIZONTALEXTENT = 404
 #End Region
 
 
 #Region "NumberFormattingFunctions"
-    <DllImport("user32.dll", EntryPoint:="SendMessage")>
-    Friend Function SendMessage(ByVal hWnd As IntPtr, ByVal wMsg As Integer, ByVal wParam As IntPtr, ByVal lParam As IntPtr) As Integer
-    End Function
-
-    <DllImport("STMCLC32.DLL", EntryPoint:="_STMPROP@100")>
-    Friend Sub StmProp(ByRef IFlag As Integer, ByRef CalcOthr As Integer, ByRef Pres As Double, ByRef Temp As Double, ByRef Enth As Double, ByRef Rho As Double, ByRef Entrop As Double, ByRef Energy As Double, _
-     ByRef Qual As Double, ByRef Gibbs As Double, ByRef Cp As Double, ByRef Cv As Double, ByRef Sound As Double, ByRef TCond As Double, ByRef DVisc As Double, ByRef EnthL As Double, ByRef RhoL As Double, _
-     ByRef EntL As Double, ByRef EnrgL As Double, ByRef CpL As Double, ByRef CvL As Double, ByRef SoundL As Double, ByRef TCondL As Double, ByRef DViscL As Double, ByRef ErrFlag As Integer)
-    End Sub
-
     <DllImport("STMCLC32.DLL", EntryPoint:="_STMCALC@20")>
     Friend Function StmCalc(ByRef i As Integer, ByRef j As Integer, ByRef k As Integer, ByRef l As Double, ByRef m As Double) As Double
     End Function
@@ -796,50 +627,6 @@ Module GlobalMod
     End Function
 #End Region
 
-
-#Region "Special String type converter routines"
-    Friend Function ToSTR(ByVal obj As Object) As String
-        Dim Ans As String
-        Try
-            ' A Nothing argument throws here and is turned into an empty string.
-            Ans = obj.ToString
-        Catch ex As Exception
-            Ans = ""
-        End Try
-
-        Return Ans
-    End Function
-
-    Friend Function ToUpperAFT(ByVal str As String) As String
-        Dim Ans As String
-        Try
-            ' Nothing and empty both return "", so callers never get Nothing back.
-            If String.IsNullOrEmpty(str) Then Return ""
-            ' The fixed en-US culture keeps case mapping the same whatever the user's locale, so
-            ' the same input gives the same result on every machine.
-            Ans = str.ToUpper(CultureInfoObj)
-        Catch ex As Exception
-            Ans = str
-        End Try
-
-        Return Ans
-    End Function
-
-    Friend Function ToLowerAFT(ByVal str As String) As String
-        Dim Ans As String
-        Try
-            If String.IsNullOrEmpty(str) Then Return ""
-            ' Same culture rule as ToUpperAFT; Nothing and empty return "".
-            Ans = str.ToLower(CultureInfoObj)
-        Catch ex As Exception
-            Ans = str
-        End Try
-
-        Return Ans
-    End Function
-
-
-#End Region
 
 End Module
 

@@ -90,7 +90,7 @@ Friend Class GraphCustomizationForm
         InitializeComponent()
 
         ' Add any initialization after the InitializeComponent() call.
-        Common.SetFonts(Me)
+        CommonControls.SetFonts(Me)
 
         ' Captured after InitializeComponent, so it holds the designer's background and can be
         ' used to undo the error tint.

@@ -75,6 +75,8 @@ Partial Friend Class GraphPropertiesForm
         ' Disable stacked as enabling the secondary axis enables stacked
         Me.CHK_UseStackedGraph.Enabled = False
 
+        LoadPropertyLists()
+
         ' Setup the properties data structures
         IndependentProperty.Name = Me.CMB_IndependentProperty.AFTListSelectedNameText
         ' The first graph uses whatever the combo boxes hold at load time.
@@ -91,6 +93,34 @@ Partial Friend Class GraphPropertiesForm
         GenerateGraph()
 
         Loading = False
+    End Sub
+
+    ''' <summary>
+    ''' Fills the property lists from the results: the range property is the independent one, and
+    ''' each numeric property shown in the results grid can be a dependent one. Each list starts on
+    ''' its first entry, in the preferred units, as a selection by the user sets them.
+    ''' </summary>
+    Private Sub LoadPropertyLists()
+        Dim RangeProperty As propertyEnum = GetPropertyTypeForRange()
+
+        Me.CMB_IndependentProperty.BindStart()
+        Me.CMB_IndependentProperty.AFTListAdd(PropOutputParams(RangeProperty).OutputCtrlName, RangeProperty)
+        Me.CMB_IndependentProperty.BindEnd()
+        Me.CMB_IndependentProperty.SelectedIndex = 0
+        CMB_IndependentProperty_SelectionChangeCommitted(Me.CMB_IndependentProperty, EventArgs.Empty)
+
+        For Each DependentList As AFTComboBox In New AFTComboBox() {Me.CMB_DependentProperty1, Me.CMB_DependentProperty2}
+            DependentList.BindStart()
+            For I As Integer = 1 To UBound(OutputData.ShownParameters)
+                With PropOutputParams(OutputData.ShownParameters(I).PropertyIndex)
+                    If Not .TextOnlyOutput Then DependentList.AFTListAdd(.OutputCtrlName, .ID)
+                End With
+            Next
+            DependentList.BindEnd()
+            DependentList.SelectedIndex = 0
+        Next
+        CMB_DependentProperty1_SelectionChangeCommitted(Me.CMB_DependentProperty1, EventArgs.Empty)
+        CMB_DependentProperty2_SelectionChangeCommitted(Me.CMB_DependentProperty2, EventArgs.Empty)
     End Sub
 
     ''' <summary>
@@ -558,8 +588,8 @@ Partial Friend Class GraphPropertiesForm
                 ' settle a minimum or maximum.
                 If Double.IsNaN(Minimum) Then Minimum = Value
                 If Double.IsNaN(Maximum) Then Maximum = Value
-                Minimum = Common.Minimum(Minimum, Value)
-                Maximum = Common.Maximum(Maximum, Value)
+                Minimum = CommonNumbers.Minimum(Minimum, Value)
+                Maximum = CommonNumbers.Maximum(Maximum, Value)
             End If
             RangeValue += RangeIncrement
         Next RowCalc
@@ -789,8 +819,8 @@ Partial Friend Class GraphPropertiesForm
                     NumDataPoints += 1
                     If Double.IsNaN(Minimum) Then Minimum = Value
                     If Double.IsNaN(Maximum) Then Maximum = Value
-                    Minimum = Common.Minimum(Minimum, Value)
-                    Maximum = Common.Maximum(Maximum, Value)
+                    Minimum = CommonNumbers.Minimum(Minimum, Value)
+                    Maximum = CommonNumbers.Maximum(Maximum, Value)
                 End If
                 RangeValue += RangeIncrement
             Next RowCalc
@@ -1669,36 +1699,6 @@ Partial Friend Class GraphPropertiesForm
         'Minor gridticks' interval
         minorInterval = Math.Abs(RoundNumber(majorInterval / MAJOR_MINOR, 0, 4))
     End Sub
-
-    ''' <summary>
-    ''' True when both values are finite, have the same sign, and |number1| lies within a factor of
-    ''' criteria of |number2|. With the default 0.99999 this is a relative tolerance of about
-    ''' 0.001%. E.g. 19.9999 matches 20 but 19.99 does not. Two zeros match. CDbl throws for values
-    ''' it cannot convert, before the NaN and infinity checks run.
-    ''' </summary>
-    Private Function NearRealNumbers(ByVal number1 As Object, ByVal number2 As Object, _
-                                     Optional ByVal criteria As Double = 0.99999) As Boolean
-        ' Determines if two real number values are indistinguishable graphically
-        ' Accepts any data type and assumes the values are real numbers if convertable
-        number1 = CDbl(number1)
-        number2 = CDbl(number2)
-        ' Make sure we can read the values
-        If Double.IsNaN(number1) = True Then Return False
-        If Double.IsInfinity(number1) = True Then Return False
-        If Double.IsNaN(number2) = True Then Return False
-        If Double.IsInfinity(number2) = True Then Return False
-        ' Make sure the sign is the same
-        If Math.Sign(number1) <> Math.Sign(number2) Then Return False
-        ' Determine if they are indistinguishable from each other
-        number1 = Math.Abs(number1)
-        number2 = Math.Abs(number2)
-        If number1 >= criteria * number2 AndAlso _
-           number1 <= number2 / criteria Then
-            Return True
-        Else
-            Return False
-        End If
-    End Function
 
     ''' <summary>
     ''' Handles both the toggle button and Cancel, so Cancel only hides the panel. Each opening

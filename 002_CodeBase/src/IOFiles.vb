@@ -697,9 +697,9 @@ BuildFileSaveError:
 
             ProjectPathName = dialogSettings.FileName
             ' InStrRev is 1-based, so its result used as a 0-based start lands just after the last
-            ' backslash. Example: "C:\work\pump.cpv" has its last "\" at 8, giving "pump.cpv"; the
-            ' dot is then at 5, leaving "pump".
-            ProjectName = ProjectPathName.Substring(InStrRev(ProjectPathName, "\"))
+            ' path separator (a backslash on Windows). Example: "C:\work\pump.cpv" has its last "\" at 8,
+            ' giving "pump.cpv"; the dot is then at 5, leaving "pump".
+            ProjectName = ProjectPathName.Substring(InStrRev(ProjectPathName, System.IO.Path.DirectorySeparatorChar))
             ProjectName = ProjectName.Substring(0, InStrRev(ProjectName, ".") - 1)
 
 
@@ -1513,7 +1513,7 @@ ReadLastFilesExit:
                 tempLen = Len(LastFile(i))
                 Do
                     'reads the file name without the directory
-                    If tempLen = 0 OrElse Mid(LastFile(i), tempLen, 1) = "\" Then Exit Do
+                    If tempLen = 0 OrElse Mid(LastFile(i), tempLen, 1) = System.IO.Path.DirectorySeparatorChar Then Exit Do
                     tempLen = tempLen - 1
                 Loop
 

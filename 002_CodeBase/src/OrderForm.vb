@@ -8,7 +8,7 @@ Friend Class OrderForm
     End Sub
 
     Private Sub OrderForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        Common.SetFonts(Me)
+        CommonControls.SetFonts(Me)
 
         Me.Text = AFTAppName + " Ordering Information"
 

@@ -459,7 +459,7 @@ Private Sub BTN_ApplyDefaultUnits_Click(ByVal sender As Object, _
     Call SetPreferredDefaults()
 
     If index > -1 Then
-        Me.LST_UnitFamily.AFTListSetSelectedItem(Common.Find_ListBox_ItemData_ListIndex(Me.LST_UnitFamily, index))
+        Me.LST_UnitFamily.AFTListSetSelectedItem(CommonControls.Find_ListBox_ItemData_ListIndex(Me.LST_UnitFamily, index))
     End If
 
 End Sub
@@ -620,7 +620,7 @@ End Sub
 '=====================================================================
 Private Function FindUnitSystem() As Integer
     ' The result uses the OPT_UnitSystem index coding: 0 = Both, 1 = English, 2 = Metric.
-    Return Common.GetOption(OPT_UnitSystem)
+    Return CommonControls.GetOption(OPT_UnitSystem)
 End Function
 
 #End Region                 ' Local Methods

@@ -276,10 +276,10 @@ Module elMod
         Try
             For Each ClientFeature As String In AFTFeatures
                 ' B-C is left out of the displayed list.
-                Select Case GlobalMod.ToUpperAFT(ClientFeature)
+                Select Case CommonStrings.ToUpperAFT(ClientFeature)
                     Case "B-C"
                     Case Else
-                        sMessage &= GlobalMod.ToUpperAFT(ClientFeature) & ", "
+                        sMessage &= CommonStrings.ToUpperAFT(ClientFeature) & ", "
                 End Select
             Next
             ' Drops the comma and space after the last feature.
@@ -581,7 +581,7 @@ Module elMod
         Days = Math.Round(ExpirationDays, 1, MidpointRounding.ToEven)
         Dim Message As String = ""
         If Days > 1 Then
-            Message = "You have " & GlobalMod.ToSTR(Days) & " days"
+            Message = "You have " & CommonStrings.ToSTR(Days) & " days"
         ElseIf Days = 1 Then
             Message = "You have 1 day"
         ElseIf Days < 1 Then
@@ -605,7 +605,7 @@ Module elMod
     Public Function AppendMessage(msg As String) As String
         If GlobalMod.DebugTokens Then
             Dim Filenum As Integer = FreeFile()
-            FileOpen(Filenum, Common.BuildFilePath("Token.dbg", 1, 0), OpenMode.Append)
+            FileOpen(Filenum, CommonFiles.BuildFilePath("Token.dbg", 1, 0), OpenMode.Append)
             PrintLine(Filenum, msg)
             FileClose(Filenum)
         End If
@@ -1121,7 +1121,7 @@ Module elMod
             elProxyInfo &= "Proxy Server Status = " & errmsg
             If GlobalMod.DebugTokens Then
                 Dim Filenum As Integer = FreeFile()
-                FileOpen(Filenum, Common.BuildFilePath("Token.dbg", 1, 0), OpenMode.Append)
+                FileOpen(Filenum, CommonFiles.BuildFilePath("Token.dbg", 1, 0), OpenMode.Append)
                 PrintLine(Filenum, "  Proxy Server Address = " & elProxyIP)
                 PrintLine(Filenum, "  Proxy Server Port = " & elProxyPort)
                 PrintLine(Filenum, "  Proxy Server UserName = " & elProxyUsername)

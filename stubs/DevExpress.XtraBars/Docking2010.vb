@@ -279,6 +279,8 @@ Namespace DevExpress.XtraBars.Docking2010.Views
         Public Property AllowClose As DefaultBoolean = DefaultBoolean.Default
         Public Property AllowFloat As DefaultBoolean = DefaultBoolean.Default
         Public Property AllowFloatOnDoubleClick As DefaultBoolean = DefaultBoolean.Default
+        ''' <summary>False keeps the user from switching to the document's tab.</summary>
+        Public Property AllowActivate As DefaultBoolean = DefaultBoolean.Default
         Public Property TabWidth As Integer
     End Class
 
@@ -749,7 +751,12 @@ Namespace DevExpress.XtraBars.Docking2010.Views.Tabbed
 
         Private Sub OnTabSelecting(sender As Object, e As TabControlCancelEventArgs)
             If mSwitching OrElse e.TabPage Is Nothing Then Return
-            Dim args As New DocumentCancelEventArgs(DocOfPage(e.TabPage))
+            Dim doc = DocOfPage(e.TabPage)
+            If doc IsNot Nothing AndAlso doc.Properties.AllowActivate = DefaultBoolean.False Then
+                e.Cancel = True
+                Return
+            End If
+            Dim args As New DocumentCancelEventArgs(doc)
             RaiseEvent TabMouseActivating(Me, args)
             If args.Cancel Then e.Cancel = True
         End Sub

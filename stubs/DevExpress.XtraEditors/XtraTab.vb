@@ -62,6 +62,7 @@ Namespace DevExpress.XtraTab
         Public ReadOnly Property HeaderActive As New AppearanceObject
         Public ReadOnly Property HeaderDisabled As New AppearanceObject
         Public ReadOnly Property HeaderHotTracked As New AppearanceObject
+        Public ReadOnly Property HeaderSelected As New AppearanceObject
         Public ReadOnly Property PageClient As New AppearanceObject
     End Class
 

@@ -5,6 +5,10 @@ Public Class StartTests
     ''' Runs StartForm_Load's steps up to the launch check, then sets what an approved launch sets.
     ''' </summary>
     Friend Shared Sub StartBehindLaunchCheck()
+        ' What a new process holds: an earlier test's main window ran Quit, which drops this array,
+        ' and picked recent fluids.
+        If PropOutputParams Is Nothing Then ReDim PropOutputParams(31)
+        NumRecentFluids = 0
         EXE_Mode = True
         EMPTY_VALUE = "None"
         SetVersionInfo()

@@ -1,0 +1,423 @@
+Option Compare Text
+Option Explicit On
+
+''' <summary>
+''' The solver's result readers: the output, graph, visual report, Excel and goal seek code ask
+''' for one parameter of every pipe or junction at a time, in the units they name.
+''' </summary>
+Partial Module SolveMod
+
+    Private Enum ValueKindEnum
+        kNone = 0
+        kPressure
+        kPressureDiff
+        kTemperature
+        kTempDiff
+        kMassFlow
+        kVolFlow
+        kVelocity
+        kDensity
+        kLength
+        kArea
+        kEnthalpy
+        kViscosity
+        kPressureGradient
+    End Enum
+
+    ''' <summary>
+    ''' Converts a value in solver units to Units. An empty Units leaves the solver value. PAmb
+    ''' is the ambient pressure (psia) used for gauge pressure units.
+    ''' </summary>
+    Private Function ConvertFromSolver(ByVal Value As Double, ByVal Kind As ValueKindEnum, ByVal Units As String, Optional ByVal PAmb As Single = -1) As Double
+        Dim F As Double
+
+        If Len(Trim(Units)) = 0 Or Units = "None" Then Return Value
+        Select Case Kind
+            Case ValueKindEnum.kPressure
+                Return ConvertPressure(CSng(Value), "", Units, PAmb)
+            Case ValueKindEnum.kTemperature
+                Return ConvertTemperature(CSng(Value), "", Units)
+            Case ValueKindEnum.kPressureDiff
+                F = Convert_To_psid(Units)
+            Case ValueKindEnum.kTempDiff
+                F = Convert_To_DeltaRankine(Units)
+            Case ValueKindEnum.kMassFlow
+                F = Convert_To_lbm_s(Units)
+            Case ValueKindEnum.kVolFlow
+                F = Convert_To_CFS(Units)
+            Case ValueKindEnum.kVelocity
+                F = Convert_to_FPS(Units)
+            Case ValueKindEnum.kDensity
+                F = Convert_To_lbm_ft3(Units)
+            Case ValueKindEnum.kLength
+                F = Convert_To_Feet(Units)
+            Case ValueKindEnum.kArea
+                F = Convert_To_Feet_Squared(Units)
+            Case ValueKindEnum.kEnthalpy
+                Return Value * Convert_From_Btu_p_lbm(Units)
+            Case ValueKindEnum.kViscosity
+                F = Convert_To_lbm_p_sec_ft(Units)
+            Case ValueKindEnum.kPressureGradient
+                F = Convert_To_PsiaPerFt(Units)
+            Case Else
+                Return Value
+        End Select
+        If F = 0 Then Return Value
+        Return Value / F
+    End Function
+
+    ''' <summary>One pipe output parameter in solver units, and its kind for unit conversion.</summary>
+    Private Function PipeValue(ByVal p As Integer, ByVal ParamID As Integer, ByRef Kind As ValueKindEnum) As Double
+        Dim Cp As Double = GasCp()
+        Dim L As Double = PipeObj(p).LengthTotalFeet
+        Dim z1 As Double = PipeObj(p).PipeElevationFeet(1)
+        Dim z2 As Double = PipeObj(p).PipeElevationFeet(2)
+
+        Kind = ValueKindEnum.kNone
+        With PipeResults(p)
+            Select Case ParamID
+                Case PipeOutputParameters.OUT_PIPE_Q_IN : Kind = ValueKindEnum.kVolFlow : Return SafeDiv(.Mdot, .Rho1)
+                Case PipeOutputParameters.OUT_PIPE_Q_OUT : Kind = ValueKindEnum.kVolFlow : Return SafeDiv(.Mdot, .Rho2)
+                Case PipeOutputParameters.OUT_PIPE_Q_AVG : Kind = ValueKindEnum.kVolFlow : Return SafeDiv(.Mdot, (.Rho1 + .Rho2) / 2)
+                Case PipeOutputParameters.OUT_PIPE_MDOT : Kind = ValueKindEnum.kMassFlow : Return .Mdot
+                Case PipeOutputParameters.OUT_PIPE_V_IN : Kind = ValueKindEnum.kVelocity : Return .Vel1
+                Case PipeOutputParameters.OUT_PIPE_V_OUT : Kind = ValueKindEnum.kVelocity : Return .Vel2
+                Case PipeOutputParameters.OUT_PIPE_V_AVG : Kind = ValueKindEnum.kVelocity : Return (.Vel1 + .Vel2) / 2
+                Case PipeOutputParameters.OUT_PIPE_P_IN : Kind = ValueKindEnum.kPressure : Return .PStatic1
+                Case PipeOutputParameters.OUT_PIPE_P_OUT : Kind = ValueKindEnum.kPressure : Return .PStatic2
+                Case PipeOutputParameters.OUT_PIPE_P_AVG : Kind = ValueKindEnum.kPressure : Return (.PStatic1 + .PStatic2) / 2
+                Case PipeOutputParameters.OUT_PIPE_PO_IN : Kind = ValueKindEnum.kPressure : Return .PStag1
+                Case PipeOutputParameters.OUT_PIPE_PO_OUT : Kind = ValueKindEnum.kPressure : Return .PStag2
+                Case PipeOutputParameters.OUT_PIPE_PO_AVG : Kind = ValueKindEnum.kPressure : Return (.PStag1 + .PStag2) / 2
+                Case PipeOutputParameters.OUT_PIPE_PMAX : Kind = ValueKindEnum.kPressure : Return Math.Max(.PStatic1, .PStatic2)
+                Case PipeOutputParameters.OUT_PIPE_PMIN : Kind = ValueKindEnum.kPressure : Return Math.Min(.PStatic1, .PStatic2)
+                Case PipeOutputParameters.OUT_PIPE_PDYN : Kind = ValueKindEnum.kPressureDiff : Return .PStag1 - .PStatic1
+                Case PipeOutputParameters.OUT_PIPE_DP : Kind = ValueKindEnum.kPressureDiff : Return .PStatic1 - .PStatic2
+                Case PipeOutputParameters.OUT_PIPE_DPF : Kind = ValueKindEnum.kPressureDiff : Return .DPFriction
+                Case PipeOutputParameters.OUT_PIPE_DPC : Kind = ValueKindEnum.kPressureDiff : Return .DPFittings
+                Case PipeOutputParameters.OUT_PIPE_DPA : Kind = ValueKindEnum.kPressureDiff : Return (.PStag1 - .PStag2) - .DPFriction - .DPFittings - .DPGravity
+                Case PipeOutputParameters.OUT_PIPE_DPG : Kind = ValueKindEnum.kPressureDiff : Return .DPGravity
+                Case PipeOutputParameters.OUT_PIPE_DPO : Kind = ValueKindEnum.kPressureDiff : Return .PStag1 - .PStag2
+                Case PipeOutputParameters.OUT_PIPE_DPODX : Kind = ValueKindEnum.kPressureGradient : Return SafeDiv(.PStag1 - .PStag2, L)
+                Case PipeOutputParameters.OUT_PIPE_DPFDX : Kind = ValueKindEnum.kPressureGradient : Return SafeDiv(.DPFriction, L)
+                Case PipeOutputParameters.OUT_PIPE_DPGDX : Kind = ValueKindEnum.kPressureGradient : Return SafeDiv(.DPGravity, L)
+                Case PipeOutputParameters.OUT_PIPE_HGL_IN : Kind = ValueKindEnum.kLength : Return z1 + SafeDiv(.PStatic1 * 144, .Rho1)
+                Case PipeOutputParameters.OUT_PIPE_HGL_OUT : Kind = ValueKindEnum.kLength : Return z2 + SafeDiv(.PStatic2 * 144, .Rho2)
+                Case PipeOutputParameters.OUT_PIPE_EGL_IN : Kind = ValueKindEnum.kLength : Return z1 + SafeDiv(.PStag1 * 144, .Rho1)
+                Case PipeOutputParameters.OUT_PIPE_EGL_OUT : Kind = ValueKindEnum.kLength : Return z2 + SafeDiv(.PStag2 * 144, .Rho2)
+                Case PipeOutputParameters.OUT_PIPE_T_IN : Kind = ValueKindEnum.kTemperature : Return .TStatic1
+                Case PipeOutputParameters.OUT_PIPE_T_OUT : Kind = ValueKindEnum.kTemperature : Return .TStatic2
+                Case PipeOutputParameters.OUT_PIPE_T_AVG : Kind = ValueKindEnum.kTemperature : Return (.TStatic1 + .TStatic2) / 2
+                Case PipeOutputParameters.OUT_PIPE_TO_IN : Kind = ValueKindEnum.kTemperature : Return .TStag1
+                Case PipeOutputParameters.OUT_PIPE_TO_OUT : Kind = ValueKindEnum.kTemperature : Return .TStag2
+                Case PipeOutputParameters.OUT_PIPE_TO_AVG : Kind = ValueKindEnum.kTemperature : Return (.TStag1 + .TStag2) / 2
+                Case PipeOutputParameters.OUT_PIPE_DTO : Kind = ValueKindEnum.kTempDiff : Return .TStag2 - .TStag1
+                Case PipeOutputParameters.OUT_PIPE_ENTH_IN : Kind = ValueKindEnum.kEnthalpy : Return Cp * .TStatic1
+                Case PipeOutputParameters.OUT_PIPE_ENTH_OUT : Kind = ValueKindEnum.kEnthalpy : Return Cp * .TStatic2
+                Case PipeOutputParameters.OUT_PIPE_ENTH_AVG : Kind = ValueKindEnum.kEnthalpy : Return Cp * (.TStatic1 + .TStatic2) / 2
+                Case PipeOutputParameters.OUT_PIPE_ENTHO_IN : Kind = ValueKindEnum.kEnthalpy : Return Cp * .TStag1
+                Case PipeOutputParameters.OUT_PIPE_ENTHO_OUT : Kind = ValueKindEnum.kEnthalpy : Return Cp * .TStag2
+                Case PipeOutputParameters.OUT_PIPE_ENTHO_AVG : Kind = ValueKindEnum.kEnthalpy : Return Cp * (.TStag1 + .TStag2) / 2
+                Case PipeOutputParameters.OUT_PIPE_DENTHO : Kind = ValueKindEnum.kEnthalpy : Return Cp * (.TStag2 - .TStag1)
+                Case PipeOutputParameters.OUT_PIPE_RHO_IN : Kind = ValueKindEnum.kDensity : Return .Rho1
+                Case PipeOutputParameters.OUT_PIPE_RHO_OUT : Kind = ValueKindEnum.kDensity : Return .Rho2
+                Case PipeOutputParameters.OUT_PIPE_RHO_AVG : Kind = ValueKindEnum.kDensity : Return (.Rho1 + .Rho2) / 2
+                Case PipeOutputParameters.OUT_PIPE_RHO_O_IN : Kind = ValueKindEnum.kDensity : Return SafeDiv(.PStag1 * 144, FluidRg * .TStag1)
+                Case PipeOutputParameters.OUT_PIPE_RHO_O_OUT : Kind = ValueKindEnum.kDensity : Return SafeDiv(.PStag2 * 144, FluidRg * .TStag2)
+                Case PipeOutputParameters.OUT_PIPE_RHO_O_AVG : Kind = ValueKindEnum.kDensity : Return SafeDiv((.PStag1 + .PStag2) * 72, FluidRg * .TStag1)
+                Case PipeOutputParameters.OUT_PIPE_MU_IN, PipeOutputParameters.OUT_PIPE_MU_OUT, PipeOutputParameters.OUT_PIPE_MU_AVG : Kind = ValueKindEnum.kViscosity : Return .Mu
+                Case PipeOutputParameters.OUT_PIPE_CP_IN, PipeOutputParameters.OUT_PIPE_CP_OUT, PipeOutputParameters.OUT_PIPE_CP_AVG : Return Cp
+                Case PipeOutputParameters.OUT_PIPE_A_IN : Kind = ValueKindEnum.kVelocity : Return .Sonic1
+                Case PipeOutputParameters.OUT_PIPE_A_OUT : Kind = ValueKindEnum.kVelocity : Return .Sonic2
+                Case PipeOutputParameters.OUT_PIPE_A_AVG : Kind = ValueKindEnum.kVelocity : Return (.Sonic1 + .Sonic2) / 2
+                Case PipeOutputParameters.OUT_PIPE_MACH_IN : Return .Mach1
+                Case PipeOutputParameters.OUT_PIPE_MACH_OUT : Return .Mach2
+                Case PipeOutputParameters.OUT_PIPE_MACH_AVG : Return (.Mach1 + .Mach2) / 2
+                Case PipeOutputParameters.OUT_PIPE_FF : Return .Ff
+                Case PipeOutputParameters.OUT_PIPE_RN_IN, PipeOutputParameters.OUT_PIPE_RN_OUT, PipeOutputParameters.OUT_PIPE_RN_AVG : Return .Re
+                Case PipeOutputParameters.OUT_PIPE_Z_IN, PipeOutputParameters.OUT_PIPE_Z_OUT, PipeOutputParameters.OUT_PIPE_Z_AVG : Return 1
+                Case PipeOutputParameters.OUT_PIPE_GAMMA_IN, PipeOutputParameters.OUT_PIPE_GAMMA_OUT, PipeOutputParameters.OUT_PIPE_GAMMA_AVG : Return FluidGamma
+                Case PipeOutputParameters.OUT_PIPE_KF : Return SafeDiv(.Ff * L, PipeObj(p).IDFeet(diaChangeEnum.diaSolver))
+                Case PipeOutputParameters.OUT_PIPE_KC : Return .KFittings
+                Case PipeOutputParameters.OUT_PIPE_KTOTAL : Return SafeDiv(.Ff * L, PipeObj(p).IDFeet(diaChangeEnum.diaSolver)) + .KFittings
+                Case PipeOutputParameters.OUT_PIPE_L : Kind = ValueKindEnum.kLength : Return L
+                Case PipeOutputParameters.OUT_PIPE_D : Kind = ValueKindEnum.kLength : Return PipeObj(p).IDFeet(diaChangeEnum.diaSolver)
+                Case PipeOutputParameters.OUT_PIPE_AREA : Kind = ValueKindEnum.kArea : Return PipeObj(p).Area(diaChangeEnum.diaSolver)
+                Case PipeOutputParameters.OUT_PIPE_EPS : Kind = ValueKindEnum.kLength : Return PipeObj(p).eps(diaChangeEnum.diaSolver)
+                Case PipeOutputParameters.OUT_PIPE_RESIDENCE : Return SafeDiv(L, Math.Abs((.Vel1 + .Vel2) / 2))
+                Case PipeOutputParameters.OUT_PIPE_ELEV_IN : Kind = ValueKindEnum.kLength : Return z1
+                Case PipeOutputParameters.OUT_PIPE_ELEV_OUT : Kind = ValueKindEnum.kLength : Return z2
+                Case PipeOutputParameters.OUT_PIPE_PAMBIENT_IN : Kind = ValueKindEnum.kPressure : Return GetPAmbientAt(PressureAmbientLocationEnum.UseElevation, 0, 0, CSng(z1), 0)
+                Case PipeOutputParameters.OUT_PIPE_PAMBIENT_OUT : Kind = ValueKindEnum.kPressure : Return GetPAmbientAt(PressureAmbientLocationEnum.UseElevation, 0, 0, CSng(z2), 0)
+                Case PipeOutputParameters.OUT_PIPE_SOLUTION_STATUS, PipeOutputParameters.OUT_PIPE_SPECIAL_COND : Return PipeObj(p).SpecialConditionSolver
+                Case Else
+                    Return 0
+            End Select
+        End With
+    End Function
+
+    ''' <summary>One junction output parameter in solver units, and its kind.</summary>
+    Private Function JctValue(ByVal j As Integer, ByVal ParamID As Integer, ByRef Kind As ValueKindEnum) As Double
+        Dim Cp As Double = GasCp()
+        Dim z1 As Double = JctObj(j).JctElevation(1)
+        Dim z2 As Double = JctObj(j).JctElevation(2)
+
+        Kind = ValueKindEnum.kNone
+        With JctResults(j)
+            Select Case ParamID
+                Case JctOutputParameters.OUT_JCT_P_IN : Kind = ValueKindEnum.kPressure : Return .PStaticIn
+                Case JctOutputParameters.OUT_JCT_P_OUT : Kind = ValueKindEnum.kPressure : Return .PStaticOut
+                Case JctOutputParameters.OUT_JCT_PO_IN : Kind = ValueKindEnum.kPressure : Return .PStagIn
+                Case JctOutputParameters.OUT_JCT_PO_OUT : Kind = ValueKindEnum.kPressure : Return .PStagOut
+                Case JctOutputParameters.OUT_JCT_DP : Kind = ValueKindEnum.kPressureDiff : Return .PStaticIn - .PStaticOut
+                Case JctOutputParameters.OUT_JCT_DPO : Kind = ValueKindEnum.kPressureDiff : Return .PStagIn - .PStagOut
+                Case JctOutputParameters.OUT_JCT_HGL_IN : Kind = ValueKindEnum.kLength : Return z1 + SafeDiv(.PStaticIn * 144, .RhoIn)
+                Case JctOutputParameters.OUT_JCT_HGL_OUT : Kind = ValueKindEnum.kLength : Return z2 + SafeDiv(.PStaticOut * 144, .RhoIn)
+                Case JctOutputParameters.OUT_JCT_EGL_IN : Kind = ValueKindEnum.kLength : Return z1 + SafeDiv(.PStagIn * 144, .RhoIn)
+                Case JctOutputParameters.OUT_JCT_EGL_OUT : Kind = ValueKindEnum.kLength : Return z2 + SafeDiv(.PStagOut * 144, .RhoIn)
+                Case JctOutputParameters.OUT_JCT_DH : Kind = ValueKindEnum.kLength : Return SafeDiv((.PStagIn - .PStagOut) * 144, .RhoIn)
+                Case JctOutputParameters.OUT_JCT_T_IN : Kind = ValueKindEnum.kTemperature : Return .TStaticIn
+                Case JctOutputParameters.OUT_JCT_T_OUT : Kind = ValueKindEnum.kTemperature : Return .TStaticOut
+                Case JctOutputParameters.OUT_JCT_TO_IN : Kind = ValueKindEnum.kTemperature : Return .TStagIn
+                Case JctOutputParameters.OUT_JCT_TO_OUT : Kind = ValueKindEnum.kTemperature : Return .TStagOut
+                Case JctOutputParameters.OUT_JCT_DTO : Kind = ValueKindEnum.kTempDiff : Return .TStagOut - .TStagIn
+                Case JctOutputParameters.OUT_JCT_H_IN : Kind = ValueKindEnum.kEnthalpy : Return Cp * .TStaticIn
+                Case JctOutputParameters.OUT_JCT_H_OUT : Kind = ValueKindEnum.kEnthalpy : Return Cp * .TStaticOut
+                Case JctOutputParameters.OUT_JCT_HO_IN : Kind = ValueKindEnum.kEnthalpy : Return Cp * .TStagIn
+                Case JctOutputParameters.OUT_JCT_HO_OUT : Kind = ValueKindEnum.kEnthalpy : Return Cp * .TStagOut
+                Case JctOutputParameters.OUT_JCT_DHO : Kind = ValueKindEnum.kEnthalpy : Return Cp * (.TStagOut - .TStagIn)
+                Case JctOutputParameters.OUT_JCT_MASS_FLOW : Kind = ValueKindEnum.kMassFlow : Return .MdotNet
+                Case JctOutputParameters.OUT_JCT_VOL_FLOW : Kind = ValueKindEnum.kVolFlow : Return SafeDiv(.MdotNet, .RhoIn)
+                Case JctOutputParameters.OUT_JCT_M_THRU : Kind = ValueKindEnum.kMassFlow : Return .MdotThru
+                Case JctOutputParameters.OUT_JCT_Q_THRU : Kind = ValueKindEnum.kVolFlow : Return SafeDiv(.MdotThru, .RhoIn)
+                Case JctOutputParameters.OUT_JCT_ELEV_IN : Kind = ValueKindEnum.kLength : Return z1
+                Case JctOutputParameters.OUT_JCT_ELEV_OUT : Kind = ValueKindEnum.kLength : Return z2
+                Case JctOutputParameters.OUT_JCT_K : Return .K
+                Case JctOutputParameters.OUT_JCT_PAMBIENT_IN : Kind = ValueKindEnum.kPressure : Return GetPAmbientAt(PressureAmbientLocationEnum.UseElevation, 0, 0, CSng(z1), 0)
+                Case JctOutputParameters.OUT_JCT_PAMBIENT_OUT : Kind = ValueKindEnum.kPressure : Return GetPAmbientAt(PressureAmbientLocationEnum.UseElevation, 0, 0, CSng(z2), 0)
+                Case JctOutputParameters.OUT_JCT_SOLUTION_STATUS, JctOutputParameters.OUT_JCT_SPECIAL_COND : Return JctObj(j).SpecialConditionSolver
+                Case Else
+                    Return 0
+            End Select
+        End With
+    End Function
+
+    Private Function SafeDiv(ByVal A As Double, ByVal B As Double) As Double
+        If B = 0 Then Return 0
+        Return A / B
+    End Function
+
+    ''' <summary>
+    ''' Fills Values(PipeIndex) for every pipe with the output parameter ParamID. With
+    ''' ConvertUnits True and Units given, values are in Units; otherwise in solver units. The
+    ''' array is enlarged to MaxPipeIndex when it is smaller. Index, TimeStep, UseOutputFileOnly
+    ''' and ActionCode select transient steps and output files, which the steady solution does
+    ''' not have.
+    ''' </summary>
+    Public Sub GetPipeOutputVars(ByRef Values() As Double, ByRef ParamID As Integer, Optional ByRef Units As String = "", Optional ByVal Index As Integer = -1, Optional ByVal Expanded As Boolean = False, Optional ByVal ConvertUnits As Boolean = True, Optional ByVal TimeStep As Integer = -1, Optional ByVal UseOutputFileOnly As Boolean = False, Optional ByVal ActionCode As Integer = 3)
+        Dim p As Integer
+        Dim Kind As ValueKindEnum
+        Dim V As Double
+
+        If Values Is Nothing OrElse Values.GetUpperBound(0) < MaxPipeIndex Then ReDim Preserve Values(MaxPipeIndex)
+        For p = 1 To MaxPipeIndex
+            If PipeObj(p) Is Nothing Or p > PipeResults.GetUpperBound(0) Then
+                Values(p) = 0
+                Continue For
+            End If
+            V = PipeValue(p, ParamID, Kind)
+            If ConvertUnits Then
+                Dim PAmb As Single = -1
+                If Kind = ValueKindEnum.kPressure Then PAmb = GetPAmbientAt(PressureAmbientLocationEnum.UseElevation, 0, 0, PipeObj(p).PipeElevationFeet(1), 0)
+                V = ConvertFromSolver(V, Kind, Units, PAmb)
+            End If
+            Values(p) = V
+        Next p
+    End Sub
+
+    ''' <summary>Like GetPipeOutputVars, for the junctions (Values(JctIndex)).</summary>
+    Public Sub GetJctOutputVars(ByRef Values() As Double, ByRef ParamID As Integer, Optional ByRef Units As String = "", Optional ByVal Index As Integer = -1, Optional ByVal ConvertUnits As Boolean = True, Optional ByVal TimeStep As Integer = -1, Optional ByVal AllObjs As Boolean = False, Optional ByVal ActionCode As Integer = 3, Optional ByVal UseOutputFileOnly As Boolean = False)
+        Dim j As Integer
+        Dim Kind As ValueKindEnum
+        Dim V As Double
+
+        If Values Is Nothing OrElse Values.GetUpperBound(0) < MaxJctIndex Then ReDim Preserve Values(MaxJctIndex)
+        For j = 1 To MaxJctIndex
+            If JctObj(j) Is Nothing Or j > JctResults.GetUpperBound(0) Then
+                Values(j) = 0
+                Continue For
+            End If
+            V = JctValue(j, ParamID, Kind)
+            If ConvertUnits Then
+                Dim PAmb As Single = -1
+                If Kind = ValueKindEnum.kPressure Then PAmb = GetPAmbientAt(PressureAmbientLocationEnum.UseElevation, 0, 0, JctObj(j).JctElevation(1), 0)
+                V = ConvertFromSolver(V, Kind, Units, PAmb)
+            End If
+            Values(j) = V
+        Next j
+    End Sub
+
+    ''' <summary>
+    ''' Input data of every junction as text (Values(JctIndex)): its type name, name or number
+    ''' by ParamID; anything else gives the junction's number and name.
+    ''' </summary>
+    Public Sub GetJctInputVars(ByRef Values() As String, ByVal ParamID As Integer, Optional ByVal Index As Integer = -1, Optional ByVal TimeStep As Integer = -1)
+        Dim j As Integer
+
+        If Values Is Nothing OrElse Values.GetUpperBound(0) < MaxJctIndex Then ReDim Preserve Values(MaxJctIndex)
+        For j = 1 To MaxJctIndex
+            If JctObj(j) Is Nothing Then Continue For
+            Select Case ParamID
+                Case JctOutputParameters.OUT_JCT_NAME
+                    Values(j) = JctObj(j).Name
+                Case JctOutputParameters.OUT_JCT_TYPE
+                    Values(j) = ToSTR(JctObj(j).JctType)
+                Case Else
+                    Values(j) = JctObj(j).NumberAndName(True, 1, False)
+            End Select
+        Next j
+    End Sub
+
+    ''' <summary>Valve summary values for the junctions ObjIndex(1..NumObjs) into Values(1..).</summary>
+    Public Sub GetValveSumOutputVars(ByVal NumObjs As Integer, ByRef ObjIndex() As Integer, ByRef Values() As Double, ByRef ParamID As Integer, Optional ByRef Units As String = "", Optional ByVal Dummy As Integer = 0, Optional ByVal ConvertUnits As Boolean = True, Optional ByVal TimeStep As Integer = -1, Optional ByVal AllObjs As Boolean = False)
+        Dim i, j As Integer
+        Dim Kind As ValueKindEnum
+        Dim V As Double
+
+        If Values Is Nothing OrElse Values.GetUpperBound(0) < NumObjs Then ReDim Preserve Values(NumObjs)
+        For i = 1 To NumObjs
+            j = ObjIndex(i)
+            V = 0
+            Kind = ValueKindEnum.kNone
+            If j > 0 And j <= JctResults.GetUpperBound(0) Then
+                Select Case ParamID
+                    Case valvesumOutputEnum.valvesumVolumeFlow : V = JctValue(j, JctOutputParameters.OUT_JCT_Q_THRU, Kind)
+                    Case valvesumOutputEnum.valvesumMassFlow : V = JctValue(j, JctOutputParameters.OUT_JCT_M_THRU, Kind)
+                    Case valvesumOutputEnum.valvesumDP : V = JctValue(j, JctOutputParameters.OUT_JCT_DPO, Kind)
+                    Case valvesumOutputEnum.valvesumDH : V = JctValue(j, JctOutputParameters.OUT_JCT_DH, Kind)
+                    Case valvesumOutputEnum.valvesumPInlet : V = JctValue(j, JctOutputParameters.OUT_JCT_PO_IN, Kind)
+                    Case valvesumOutputEnum.valvesumK : V = JctResults(j).K
+                End Select
+            End If
+            If ConvertUnits Then V = ConvertFromSolver(V, Kind, Units)
+            Values(i) = V
+        Next i
+    End Sub
+
+    ''' <summary>Tank summary values for the junctions ObjIndex(1..NumObjs) into Values(1..).</summary>
+    Public Sub GetTankSumOutputVars(ByVal NumObjs As Integer, ByRef ObjIndex() As Integer, ByRef Values() As Double, ByRef ParamID As Integer, Optional ByRef Units As String = "", Optional ByVal Dummy As Integer = 0, Optional ByVal ConvertUnits As Boolean = True, Optional ByVal TimeStep As Integer = -1, Optional ByVal AllObjs As Boolean = False)
+        Dim i, j As Integer
+        Dim Kind As ValueKindEnum
+        Dim V As Double
+
+        If Values Is Nothing OrElse Values.GetUpperBound(0) < NumObjs Then ReDim Preserve Values(NumObjs)
+        For i = 1 To NumObjs
+            j = ObjIndex(i)
+            V = 0
+            Kind = ValueKindEnum.kNone
+            If j > 0 And j <= JctResults.GetUpperBound(0) Then
+                Select Case ParamID
+                    Case tanksumOutputEnum.TanksumSurfacePressure : V = JctValue(j, JctOutputParameters.OUT_JCT_PO_IN, Kind)
+                    Case tanksumOutputEnum.TanksumNetMassFlow : V = JctValue(j, JctOutputParameters.OUT_JCT_MASS_FLOW, Kind)
+                    Case tanksumOutputEnum.TanksumNetVolumeFlow : V = JctValue(j, JctOutputParameters.OUT_JCT_VOL_FLOW, Kind)
+                    Case tanksumOutputEnum.tanksumTemperature : V = JctValue(j, JctOutputParameters.OUT_JCT_TO_IN, Kind)
+                    Case tanksumOutputEnum.TanksumSurfaceElev : V = JctValue(j, JctOutputParameters.OUT_JCT_ELEV_IN, Kind)
+                End Select
+            End If
+            If ConvertUnits Then V = ConvertFromSolver(V, Kind, Units)
+            Values(i) = V
+        Next i
+    End Sub
+
+    ''' <summary>Pump summary values for the junctions ObjIndex(1..NumObjs) into Values(1..).</summary>
+    Public Sub GetPumpSumOutputVars(ByVal NumObjs As Integer, ByRef ObjIndex() As Integer, ByRef Values() As Double, ByRef ParamID As Integer, Optional ByRef Units As String = "", Optional ByVal Dummy As Integer = 0, Optional ByVal vischeadred As Boolean = True, Optional ByVal ConvertUnits As Boolean = True, Optional ByVal TimeStep As Integer = -1, Optional ByVal AllObjs As Boolean = False)
+        Dim i, j As Integer
+        Dim Kind As ValueKindEnum
+        Dim V As Double
+
+        If Values Is Nothing OrElse Values.GetUpperBound(0) < NumObjs Then ReDim Preserve Values(NumObjs)
+        For i = 1 To NumObjs
+            j = ObjIndex(i)
+            V = 0
+            Kind = ValueKindEnum.kNone
+            If j > 0 And j <= JctResults.GetUpperBound(0) Then
+                Select Case ParamID
+                    Case pumpsumOutputEnum.pumpsumVolumeFlow : V = JctValue(j, JctOutputParameters.OUT_JCT_Q_THRU, Kind)
+                    Case pumpsumOutputEnum.pumpsumMassFlow : V = JctValue(j, JctOutputParameters.OUT_JCT_M_THRU, Kind)
+                    Case pumpsumOutputEnum.pumpsumDP : V = -JctValue(j, JctOutputParameters.OUT_JCT_DPO, Kind)
+                    Case pumpsumOutputEnum.pumpsumDH : V = -JctValue(j, JctOutputParameters.OUT_JCT_DH, Kind)
+                End Select
+            End If
+            If ConvertUnits Then V = ConvertFromSolver(V, Kind, Units)
+            Values(i) = V
+        Next i
+    End Sub
+
+    ''' <summary>Heat exchanger summary values for the junctions ObjIndex(1..NumObjs) into Values(1..).</summary>
+    Public Sub GetHexSumOutputVars(ByVal NumObjs As Integer, ByRef ObjIndex() As Integer, ByRef Values() As Double, ByRef ParamID As Integer, Optional ByRef Units As String = "", Optional ByVal Dummy As Integer = 0, Optional ByVal ConvertUnits As Boolean = True, Optional ByVal TimeStep As Integer = -1, Optional ByVal AllObjs As Boolean = False)
+        Dim i, j As Integer
+        Dim Kind As ValueKindEnum
+        Dim V As Double
+
+        If Values Is Nothing OrElse Values.GetUpperBound(0) < NumObjs Then ReDim Preserve Values(NumObjs)
+        For i = 1 To NumObjs
+            j = ObjIndex(i)
+            V = 0
+            Kind = ValueKindEnum.kNone
+            If j > 0 And j <= JctResults.GetUpperBound(0) Then
+                Select Case ParamID
+                    Case hexsumOutputEnum.hexsumVolumeFlow : V = JctValue(j, JctOutputParameters.OUT_JCT_Q_THRU, Kind)
+                    Case hexsumOutputEnum.hexsumMassFlow : V = JctValue(j, JctOutputParameters.OUT_JCT_M_THRU, Kind)
+                    Case hexsumOutputEnum.hexsumDP : V = JctValue(j, JctOutputParameters.OUT_JCT_DPO, Kind)
+                    Case hexsumOutputEnum.hexsumDH : V = JctValue(j, JctOutputParameters.OUT_JCT_DH, Kind)
+                    Case hexsumOutputEnum.hexsumTIn : V = JctValue(j, JctOutputParameters.OUT_JCT_TO_IN, Kind)
+                    Case hexsumOutputEnum.hexsumTOut : V = JctValue(j, JctOutputParameters.OUT_JCT_TO_OUT, Kind)
+                End Select
+            End If
+            If ConvertUnits Then V = ConvertFromSolver(V, Kind, Units)
+            Values(i) = V
+        Next i
+    End Sub
+
+    ''' <summary>
+    ''' Ambient pressure (psia) at an elevation (feet) or at a pipe end. With a constant ambient
+    ''' pressure every place has the system value; otherwise it falls with elevation by the
+    ''' standard atmosphere.
+    ''' </summary>
+    Public Function GetPAmbientAt(ByVal LocationType As Integer, Optional ByVal PipeIndex As Integer = 0, Optional ByVal PipeLocation As Integer = 0, Optional ByVal ElevationFeet As Single = 0, Optional ByVal TimeSeconds As Single = 0) As Single
+        Dim P0 As Double = SystemData.PAmbientPSIA
+        Dim z As Double = ElevationFeet
+
+        If P0 <= 0 Then P0 = 14.696
+        If LocationType = PressureAmbientLocationEnum.UsePipeIndex And PipeIndex > 0 And PipeIndex <= MaxPipeIndex Then
+            If PipeLocation = 2 Then
+                z = PipeObj(PipeIndex).PipeElevationFeet(2)
+            Else
+                z = PipeObj(PipeIndex).PipeElevationFeet(1)
+            End If
+        End If
+        If SystemData.AmbientPressureVariation = AmbientPressureVariationEnum.ConstantPressure Then Return CSng(P0)
+        Return CSng(P0 * (1 - 0.0000068756 * z) ^ 5.2559)
+    End Function
+
+    ''' <summary>
+    ''' Factor from head (feet of fluid) to pressure (psi) for the gas in a pipe: rho g / gc / 144,
+    ''' with the density at the inlet, the outlet, or their mean when both or neither are asked.
+    ''' </summary>
+    Public Function HToP(ByVal PipeIndex As Integer, ByVal Gravity As Single, Optional ByVal Inlet As Boolean = True, Optional ByVal Outlet As Boolean = False) As Single
+        Dim Rho As Double
+
+        If PipeIndex <= 0 Or PipeIndex > PipeResults.GetUpperBound(0) Then Return 0
+        With PipeResults(PipeIndex)
+            If Inlet And Not Outlet Then
+                Rho = .Rho1
+            ElseIf Outlet And Not Inlet Then
+                Rho = .Rho2
+            Else
+                Rho = (.Rho1 + .Rho2) / 2
+            End If
+        End With
+        Return CSng(Rho * Gravity / GC / 144)
+    End Function
+
+End Module

@@ -1,0 +1,288 @@
+Option Compare Text
+Option Explicit On
+
+''' <summary>
+''' Model status, legs (chains of pipes between branching or boundary junctions), the output
+''' window tables and the archive of the general solution information.
+''' </summary>
+Partial Module SolveMod
+
+    ''' <summary>Pipe indexes in the order of their numbers (1-based), set by SortOutputByTag.</summary>
+    Public PipeOutputOrder(0) As Integer
+    ''' <summary>Junction indexes in the order of their numbers (1-based), set by SortOutputByTag.</summary>
+    Public JctOutputOrder(0) As Integer
+
+    ''' <summary>
+    ''' Sets the checklist flags that depend on the model itself (every pipe and junction
+    ''' defined, system properties defined), from which the main window reports whether the model
+    ''' is ready to run. With ClearOutput True, and no output shown, the results of the earlier run
+    ''' no longer belong to the model and are cleared.
+    ''' </summary>
+    Public Sub SetModelStatus(ByVal CalledFromStart As Boolean, ByVal SkipOutputCheck As Boolean, ByVal ClearOutput As Boolean)
+        If FORMMDI IsNot Nothing Then
+            FORMMDI(ChecklistEnum.checkListDefinePipesJcts) = AreAllObjDefined()
+            FORMMDI(ChecklistEnum.checkListSystemProperties) = IsFluidAllDefined()
+        End If
+        If ClearOutput And Not SkipOutputCheck And OutputData.IsThereOutput = 0 Then
+            Call ClearModelStatus(False)
+        End If
+    End Sub
+
+    ''' <summary>Forgets the results of the last run.</summary>
+    Public Sub ClearModelStatus(ByVal ClearAll As Boolean)
+        ReDim PipeResults(0)
+        ReDim JctResults(0)
+        SolverConverged = False
+        SolverIterations = 0
+        If ClearAll Then
+            HistoryNumber = 0
+            ReDim History(0)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Fills the output window's pipe and junction tables with the parameters chosen in the
+    ''' output control (OutputData.DisplayOrderPipe and DisplayOrderJct), one row per object in
+    ''' number order.
+    ''' </summary>
+    Public Sub ViewResults(ByVal CalledFromStart As Boolean, ByVal PrintOnly As Boolean, ByVal UpdateWindows As Boolean, ByVal TimeStep As Integer)
+        If FORMOutput Is Nothing Then Exit Sub
+        If OutputData.IsThereOutput = 0 Then Exit Sub
+
+        Call SortOutputByTag()
+        Call FillOutputTable(FORMOutput.GRD_PipeOutput, True)
+        Call FillOutputTable(FORMOutput.GRD_JunctionLoss, False)
+    End Sub
+
+    Private Sub FillOutputTable(ByVal Grid As RENVEVIAGrid, ByVal IsPipe As Boolean)
+        Dim Order() As OutputDisplayStruct
+        Dim Params() As COutputParam
+        Dim NumCols, c, r, Idx, NumObjs As Integer
+        Dim Values() As Double
+        Dim Units As String
+
+        If Grid Is Nothing Then Exit Sub
+        If IsPipe Then
+            Order = OutputData.DisplayOrderPipe
+            Params = PipeOutputParams
+            NumObjs = PipeOutputOrder.GetUpperBound(0)
+        Else
+            Order = OutputData.DisplayOrderJct
+            Params = JctOutputParams
+            NumObjs = JctOutputOrder.GetUpperBound(0)
+        End If
+        If Order Is Nothing Then NumCols = 0 Else NumCols = Order.Length
+
+        With Grid
+            .Rows = NumObjs + 1
+            .Cols = NumCols + 1
+            .FixedRows = 1
+            .FixedCols = 1
+            .set_TextMatrix(0, 0, If(IsPipe, "Pipe", "Jct"))
+            For r = 1 To NumObjs
+                If IsPipe Then Idx = PipeOutputOrder(r) Else Idx = JctOutputOrder(r)
+                If IsPipe Then
+                    .set_TextMatrix(r, 0, ToSTR(PipeObj(Idx).Number))
+                Else
+                    .set_TextMatrix(r, 0, ToSTR(JctObj(Idx).Number))
+                End If
+                .set_RowData(r, Idx)
+            Next r
+            For c = 1 To NumCols
+                Units = Order(c - 1).OutputDisplayUnits
+                If Units = "None" Then Units = ""
+                Dim ParamID As Integer = Order(c - 1).ParamID
+                Dim Header As String = ""
+                If Params IsNot Nothing AndAlso ParamID >= 0 AndAlso ParamID <= Params.GetUpperBound(0) AndAlso Params(ParamID) IsNot Nothing Then
+                    Header = Params(ParamID).HeaderNoUnits
+                End If
+                If Len(Units) > 0 Then Header = Header & vbCrLf & "(" & Units & ")"
+                .set_TextMatrix(0, c, Header)
+                ReDim Values(0)
+                If IsPipe Then
+                    GetPipeOutputVars(Values, ParamID, Units, -1, False, True, -1, False, 3)
+                Else
+                    GetJctOutputVars(Values, ParamID, Units, -1, True, -1, False, 3)
+                End If
+                For r = 1 To NumObjs
+                    If IsPipe Then Idx = PipeOutputOrder(r) Else Idx = JctOutputOrder(r)
+                    .set_TextMatrix(r, c, FormatNumber(Values(Idx), OutputData.Digits, TriState.True, TriState.False, TriState.False))
+                Next r
+            Next c
+        End With
+    End Sub
+
+    ''' <summary>Orders the pipes and junctions by their numbers for output (PipeOutputOrder, JctOutputOrder).</summary>
+    Public Sub SortOutputByTag()
+        Dim i, n As Integer
+        Dim Keys() As Integer
+
+        n = 0
+        ReDim PipeOutputOrder(MaxPipeIndex)
+        ReDim Keys(MaxPipeIndex)
+        For i = 1 To MaxPipeIndex
+            If PipeObj(i) Is Nothing Then Continue For
+            n += 1
+            PipeOutputOrder(n) = i
+            Keys(n) = PipeObj(i).Number
+        Next i
+        ReDim Preserve PipeOutputOrder(n)
+        ReDim Preserve Keys(n)
+        If n > 1 Then Array.Sort(Keys, PipeOutputOrder, 1, n)
+
+        n = 0
+        ReDim JctOutputOrder(MaxJctIndex)
+        ReDim Keys(MaxJctIndex)
+        For i = 1 To MaxJctIndex
+            If JctObj(i) Is Nothing Then Continue For
+            n += 1
+            JctOutputOrder(n) = i
+            Keys(n) = JctObj(i).Number
+        Next i
+        ReDim Preserve JctOutputOrder(n)
+        ReDim Preserve Keys(n)
+        If n > 1 Then Array.Sort(Keys, JctOutputOrder, 1, n)
+    End Sub
+
+    ''' <summary>1 when JctIndex is at the upstream end of the pipe, 2 when at the downstream end, 0 otherwise.</summary>
+    Public Function FindPipeEndpoint(ByVal PipeIndex As Integer, ByVal JctIndex As Integer) As Integer
+        If PipeIndex <= 0 Or PipeIndex > MaxPipeIndex Then Return 0
+        If PipeObj(PipeIndex).UpstreamJctIndex = JctIndex Then Return 1
+        If PipeObj(PipeIndex).DownstreamJctIndex = JctIndex Then Return 2
+        Return 0
+    End Function
+
+    ''' <summary>
+    ''' Finds the legs: chains of pipes joined by junctions that connect exactly two pipes and
+    ''' fix no pressure. With UpdateObjects True the leg number and the position in the leg are
+    ''' written to each pipe and junction.
+    ''' </summary>
+    Public Sub DetermineLegStatus(ByVal UpdateObjects As Boolean)
+        Dim p, j, Leg, Pos, CurPipe, CurJct, NextPipe As Integer
+        Dim PipeLeg() As Integer
+
+        ReDim PipeLeg(MaxPipeIndex)
+        ReDim LegType(MaxPipeIndex)
+        NumLegs = 0
+
+        For p = 1 To MaxPipeIndex
+            If PipeObj(p) Is Nothing Then Continue For
+            If PipeLeg(p) > 0 Then Continue For
+            'walk upstream to the start of the chain
+            CurPipe = p
+            CurJct = PipeObj(p).UpstreamJctIndex
+            Dim Guard As Integer = 0
+            Do While IsLegInterior(CurJct) And Guard <= MaxPipeIndex
+                NextPipe = OtherPipeAt(CurJct, CurPipe)
+                If NextPipe <= 0 Or NextPipe = p Then Exit Do
+                CurJct = OtherJctOf(NextPipe, CurJct)
+                CurPipe = NextPipe
+                Guard += 1
+            Loop
+            'walk downstream numbering the pipes of the leg
+            NumLegs += 1
+            Leg = NumLegs
+            Dim StartJct As Integer = CurJct
+            Pos = 0
+            Guard = 0
+            Do
+                Pos += 1
+                PipeLeg(CurPipe) = Leg
+                If UpdateObjects Then
+                    PipeObj(CurPipe).PipeInWhichLeg = Leg
+                    PipeObj(CurPipe).LegPositionIndex = Pos
+                End If
+                CurJct = OtherJctOf(CurPipe, CurJct)
+                If Not IsLegInterior(CurJct) Then Exit Do
+                If UpdateObjects Then
+                    JctObj(CurJct).JctInWhichLeg = Leg
+                    JctObj(CurJct).LegPositionIndex = Pos
+                End If
+                NextPipe = OtherPipeAt(CurJct, CurPipe)
+                If NextPipe <= 0 Or PipeLeg(NextPipe) > 0 Then Exit Do
+                CurPipe = NextPipe
+                Guard += 1
+            Loop While Guard <= MaxPipeIndex
+            LegType(Leg) = LegEndCode(StartJct) & LegEndCode(CurJct)
+        Next p
+
+        If UpdateObjects Then
+            For j = 1 To MaxJctIndex
+                If JctObj(j) Is Nothing Then Continue For
+                If Not IsLegInterior(j) Then
+                    JctObj(j).JctInWhichLeg = 0
+                    JctObj(j).LegPositionIndex = 0
+                End If
+            Next j
+        End If
+    End Sub
+
+    Private Function IsLegInterior(ByVal j As Integer) As Boolean
+        If j <= 0 Or j > MaxJctIndex Then Return False
+        If JctObj(j).NumberOfPipes <> 2 Then Return False
+        Select Case JctObj(j).JctType
+            Case JunctionTypeEnum.TANK, JunctionTypeEnum.PRESSURE_KNOWN, JunctionTypeEnum.FLOW_KNOWN
+                Return False
+        End Select
+        Return True
+    End Function
+
+    Private Function OtherPipeAt(ByVal j As Integer, ByVal p As Integer) As Integer
+        If JctObj(j).PipeIndex(1) = p Then Return JctObj(j).PipeIndex(2)
+        Return JctObj(j).PipeIndex(1)
+    End Function
+
+    Private Function OtherJctOf(ByVal p As Integer, ByVal j As Integer) As Integer
+        If PipeObj(p).UpstreamJctIndex = j Then Return PipeObj(p).DownstreamJctIndex
+        Return PipeObj(p).UpstreamJctIndex
+    End Function
+
+    ''' <summary>P known pressure, F known flow, D dead end, B branching junction.</summary>
+    Private Function LegEndCode(ByVal j As Integer) As String
+        If j <= 0 Or j > MaxJctIndex Then Return "?"
+        Select Case JctObj(j).JctType
+            Case JunctionTypeEnum.TANK, JunctionTypeEnum.PRESSURE_KNOWN
+                Return "P"
+            Case JunctionTypeEnum.FLOW_KNOWN
+                Return "F"
+            Case JunctionTypeEnum.DEAD_END
+                Return "D"
+        End Select
+        If JctObj(j).NumberOfPipes = 1 Then Return "D"
+        Return "B"
+    End Function
+
+    ''' <summary>Number of legs found by the last DetermineLegStatus.</summary>
+    Public Function GetNumLegsInSolver() As Integer
+        Return NumLegs
+    End Function
+
+    ''' <summary>Short text of the kinds of the two ends of a leg, for example "PB".</summary>
+    Public Function GetLegTypeShort(ByVal LegIndex As Integer) As String
+        If LegType Is Nothing OrElse LegIndex <= 0 OrElse LegIndex > NumLegs Then Return ""
+        Return LegType(LegIndex)
+    End Function
+
+    ''' <summary>
+    ''' General solution information for the scenario archive: 1 the run summary (converged,
+    ''' iterations, largest relative pressure change and flow imbalance, run time), 2 valves that
+    ''' changed state (none in the steady solution), 3 the automated sizing state.
+    ''' </summary>
+    Public Sub ArchiveGeneralInfo(ByVal InfoType As Integer, ByRef objStr As clsString)
+        Dim S As String
+
+        objStr.Clear()
+        Select Case InfoType
+            Case 1
+                S = CStr(If(SolverConverged, 1, 0)) & "," & ToSTR(SolverIterations) & "," & _
+                    CDecimalWrite(ToSTR(SolverMaxRelPressureChange)) & "," & CDecimalWrite(ToSTR(SolverMaxRelFlowImbalance)) & "," & _
+                    CDecimalWrite(ToSTR(SolverRunSeconds))
+            Case 3
+                S = CStr(If(GAFailed, 1, 0))
+            Case Else
+                S = ""
+        End Select
+        objStr.Add(S)
+    End Sub
+
+End Module

@@ -1,0 +1,1179 @@
+Option Compare Text
+Option Explicit On
+
+''' <summary>
+''' Steady-state solver driver. RunSolver moves the model's junction and pipe data into solver
+''' units through each object's SetupInitialSolverData, builds the network of nodes (junctions)
+''' and elements (pipes and junction losses), solves mass balance at every free node for the node
+''' stagnation pressures with a damped Newton method, balances energy by mixing stagnation
+''' temperatures at the nodes, and stores the results in the pipe and junction objects and in the
+''' result arrays that the Get*OutputVars functions read.
+''' Units inside the solver: pressure psia (psf in the flow equations), temperature deg. R, mass
+''' flow lbm/sec, length feet, density lbm/ft3.
+''' </summary>
+Module SolveMod
+
+    Public Enum runsolverEnum
+        runsolverNormal = 0
+        runsolverGraph = 1
+        runsolverBatch = 2
+        runsolverOptimization = 3
+    End Enum
+
+    Public Enum SolverErrorEnum
+        NO_ERRORS = 0
+        CANCEL_SOLVER = 1
+        MODEL_NOT_DEFINED = 2
+        NOT_CONVERGED = 3
+        NETWORK_ERROR = 4
+        STMCALC_ERROR = 5
+        OUT_FILE_PERMISSIONS_ERROR = 6
+        OPTIMIZATION_SETUP_ERROR = 7
+        OptError_Setup = 8
+    End Enum
+
+    ''' <summary>One row of the iteration history that HistoryForm lists.</summary>
+    Public Structure HistoryInfo
+        Dim HType As String
+        Dim Flow_Total As Integer
+        Dim P_Total As Integer
+        Dim P_Local As Integer
+        Dim TH_Total As Integer
+        Dim TH_Local As Integer
+        Dim MaxResAbs As Double
+        Dim MaxResRel As Double
+        Dim MaxJctAbs As Integer
+        Dim MaxJctRel As Integer
+        Dim MaxPipeAbs As Integer
+        Dim MaxPipeRel As Integer
+    End Structure
+
+    ''' <summary>Results of one pipe in solver units. Location 1 is the pipe's upstream end.</summary>
+    Public Structure PipeResultInfo
+        Dim Mdot As Double
+        Dim PStag1 As Double
+        Dim PStag2 As Double
+        Dim PStatic1 As Double
+        Dim PStatic2 As Double
+        Dim TStag1 As Double
+        Dim TStag2 As Double
+        Dim TStatic1 As Double
+        Dim TStatic2 As Double
+        Dim Rho1 As Double
+        Dim Rho2 As Double
+        Dim Vel1 As Double
+        Dim Vel2 As Double
+        Dim Mach1 As Double
+        Dim Mach2 As Double
+        Dim Sonic1 As Double
+        Dim Sonic2 As Double
+        Dim Mu As Double
+        Dim Re As Double
+        Dim Ff As Double
+        Dim KFittings As Double
+        Dim DPFriction As Double
+        Dim DPGravity As Double
+        Dim DPFittings As Double
+        Dim Closed As Boolean
+    End Structure
+
+    ''' <summary>Results of one junction in solver units (inlet and outlet side).</summary>
+    Public Structure JctResultInfo
+        Dim PStagIn As Double
+        Dim PStagOut As Double
+        Dim PStaticIn As Double
+        Dim PStaticOut As Double
+        Dim TStagIn As Double
+        Dim TStagOut As Double
+        Dim TStaticIn As Double
+        Dim TStaticOut As Double
+        Dim RhoIn As Double
+        Dim MdotNet As Double
+        Dim MdotThru As Double
+        Dim K As Double
+    End Structure
+
+    ''' <summary>Gravitational acceleration, ft/s2.</summary>
+    Public G As Single = 32.174
+    Private Const GC As Double = 32.174 'lbm-ft/lbf-s2
+    Private Const R_UNIVERSAL As Double = 1545.349 'ft-lbf/lbmol-R
+    Private Const FT_LBF_PER_BTU As Double = 778.169
+
+    Public SolverError As SolverErrorEnum
+    ''' <summary>The message of the last run that failed (empty after a good run).</summary>
+    Public SolverMessage As String = ""
+    Public GAFailed As Boolean
+    Public ProtectCheckTime As Single = -1
+    Public MatLibTest As New MatLibArrow6.MatLib
+    Friend ConductivityObj As New CMatInsThermalProps
+    Public JctConstant(,) As Single
+
+    ''' <summary>Number of transient event messages of all junctions (JUNCTION.EventMessagesByTime).</summary>
+    Public ReadOnly Property NumberOfJctEventMessages() As Integer
+        Get
+            Return NumEventMessagesAllJcts
+        End Get
+    End Property
+
+    Public IsCurrentScenarioOutputDisplayed As Boolean = True
+
+    Public History(0) As HistoryInfo
+    Public HistoryNumber As Integer
+
+    Public PipeResults(0) As PipeResultInfo
+    Public JctResults(0) As JctResultInfo
+    Public SolverIterations As Integer
+    Public SolverConverged As Boolean
+    Public SolverRunSeconds As Single
+    Public SolverMaxRelPressureChange As Double
+    Public SolverMaxRelFlowImbalance As Double
+
+    'Fluid model (ideal gas) used by the solver
+    Private FluidRg As Double 'ft-lbf/lbm-R
+    Private FluidGamma As Double
+    Private FluidMuRef As Double 'Sutherland reference viscosity, Pa-s
+    Private FluidSutherlandS As Double 'K
+
+    'Network
+    Private NumNodes As Integer
+    Private NodeP() As Double 'psia, stagnation
+    Private NodeT() As Double 'deg R, stagnation
+    Private NodeFixed() As Boolean
+    Private NodeFlowIn() As Double 'known external inflow, lbm/sec
+    Private NodeFlowInT() As Double 'temperature of the external inflow
+    Private NodeElev() As Double
+    Private NodeJct() As Integer
+    Private NodeActive() As Boolean
+    Private NodeEqn() As Integer
+    Private JctNodeIn() As Integer
+    Private JctNodeOut() As Integer
+
+    Private NumElems As Integer
+    Private ElemKind() As Integer '1 = pipe, 2 = junction loss
+    Private ElemObj() As Integer
+    Private ElemFrom() As Integer
+    Private ElemTo() As Integer
+    Private ElemK() As Double
+    Private ElemArea() As Double
+    Private ElemMdot() As Double
+    Private ElemFf() As Double
+    Private PipeElem() As Integer
+
+    Private NumLegs As Integer
+    Private LegType() As String
+
+    Private CancelRequested As Boolean
+
+    ''' <summary>
+    ''' Runs the steady solution of the current model. ErrorFlag comes back True when the run did
+    ''' not give results (model not defined, cancelled, not converged, network error). Title is
+    ''' shown on the progress window.
+    ''' </summary>
+    Public Sub RunSolver(ByVal RunType As runsolverEnum, ByRef ErrorFlag As Boolean, Optional ByVal Title As String = "")
+        Dim StartTime As Single
+        Dim Msg As String = ""
+        Dim ShowProgress As Boolean
+
+        ErrorFlag = False
+        SolverError = SolverErrorEnum.NO_ERRORS
+        SolverConverged = False
+        CancelRequested = False
+        HistoryNumber = 0
+        ReDim History(0)
+        NumEventMessagesAllJcts = 0
+        StartTime = CSng(DateAndTime.Timer)
+
+        If Not IsModelDefined(Msg) Then
+            SolverError = SolverErrorEnum.MODEL_NOT_DEFINED
+            SolverMessage = Msg
+            ErrorFlag = True
+            If RunType <> runsolverEnum.runsolverBatch Then
+                MsgBox(Msg, MsgBoxStyle.Exclamation, AFTAppName)
+            End If
+            Exit Sub
+        End If
+
+        ShowProgress = (RunType = runsolverEnum.runsolverNormal)
+        If ShowProgress Then
+            If FORMIterate Is Nothing OrElse FORMIterate.IsDisposed Then FORMIterate = New IterateForm
+            FORMIterate.StartRun(Title)
+        End If
+
+        Try
+            Call SetupBasicInternalJctArrays()
+            Call SetupFluidModel()
+            If Not BuildNetwork(Msg) Then
+                SolverError = SolverErrorEnum.NETWORK_ERROR
+            Else
+                Call SolveNetwork(ShowProgress)
+                If SolverError = SolverErrorEnum.NO_ERRORS Then
+                    Call StoreResults()
+                ElseIf SolverError = SolverErrorEnum.NETWORK_ERROR Then
+                    Msg = "The network equations could not be solved: a part of the model has no flow path to a known pressure."
+                End If
+            End If
+        Catch ex As Exception
+            WriteLog(ex)
+            Msg = ex.Message
+            SolverError = SolverErrorEnum.NETWORK_ERROR
+        End Try
+
+        SolverRunSeconds = CSng(DateAndTime.Timer) - StartTime
+        SolverMessage = Msg
+
+        If ShowProgress Then FORMIterate.EndRun(SolverError = SolverErrorEnum.NO_ERRORS)
+
+        Select Case SolverError
+            Case SolverErrorEnum.NO_ERRORS
+                OutputData.IsThereOutput = 1
+                IsCurrentScenarioOutputDisplayed = True
+                'the scenario keeps the results (junction and pipe ArchiveOutput); graph re-runs do not replace them
+                If RunType = runsolverEnum.runsolverNormal Or RunType = runsolverEnum.runsolverBatch Then
+                    Try
+                        COMPDATA.ScenarioMgr.ArchiveOutput(False)
+                    Catch ex As Exception
+                        WriteLog(ex)
+                    End Try
+                End If
+            Case SolverErrorEnum.CANCEL_SOLVER
+                ErrorFlag = True
+            Case SolverErrorEnum.NOT_CONVERGED
+                ErrorFlag = True
+                If RunType <> runsolverEnum.runsolverBatch Then
+                    MsgBox("The solution did not converge in " & ToSTR(SolverIterations) & " iterations." & vbCrLf & _
+                           "Largest relative pressure change = " & SolverMaxRelPressureChange.ToString("0.000E+00") & vbCrLf & _
+                           "Largest relative flow imbalance = " & SolverMaxRelFlowImbalance.ToString("0.000E+00"), MsgBoxStyle.Exclamation, AFTAppName)
+                End If
+            Case Else
+                ErrorFlag = True
+                If RunType <> runsolverEnum.runsolverBatch And Len(Msg) > 0 Then
+                    MsgBox(Msg, MsgBoxStyle.Exclamation, AFTAppName)
+                End If
+        End Select
+
+    End Sub
+
+    ''' <summary>Asks the running solution to stop after the current iteration.</summary>
+    Public Sub CancelSolver()
+        CancelRequested = True
+    End Sub
+
+    ''' <summary>
+    ''' True when every pipe and junction is defined (AreAllObjDefined) and the fluid and system
+    ''' properties are defined (IsFluidAllDefined). Msg says what is missing.
+    ''' </summary>
+    Public Function IsModelDefined(ByRef Msg As String) As Boolean
+        Msg = ""
+        If Not AreAllObjDefined() Then
+            Msg = "The model is not completely defined: every pipe and junction must be defined." & vbCrLf & _
+                  "To see output first complete the Checklist then choose Run Model from the Analysis Menu or toolbar."
+        ElseIf Not IsFluidAllDefined() Then
+            Msg = "The system properties are not defined." & vbCrLf & _
+                  "To see output first complete the Checklist then choose Run Model from the Analysis Menu or toolbar."
+        End If
+        Return Len(Msg) = 0
+    End Function
+
+    ''' <summary>
+    ''' Moves user input into solver units in every junction and pipe (SetupInitialSolverData)
+    ''' and sizes the junction arrays of the solver, keeping any pump curve constants already set.
+    ''' </summary>
+    Public Sub SetupBasicInternalJctArrays()
+        Dim i As Integer
+        Dim SolverType As analysisTypeEnum = analysisTypeEnum.analysisTypeSteady
+
+        If ConductivityObj Is Nothing Then ConductivityObj = New CMatInsThermalProps
+
+        For i = 1 To MaxJctIndex
+            If JctObj(i) Is Nothing Then Continue For
+            Try
+                JctObj(i).SetupInitialSolverData(SolverType)
+            Catch ex As Exception
+                WriteLog(ex)
+            End Try
+        Next i
+        For i = 1 To MaxPipeIndex
+            If PipeObj(i) Is Nothing Then Continue For
+            Try
+                PipeObj(i).SetupInitialSolverData(SolverType)
+            Catch ex As Exception
+                WriteLog(ex)
+            End Try
+        Next i
+
+        If JctConstant Is Nothing OrElse JctConstant.GetUpperBound(0) < MaxJctIndex Then
+            ReDim JctConstant(MaxJctIndex, 10)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Ideal-gas model of the working fluid: gas constant from the molecular weight of the first
+    ''' project fluid, ratio of specific heats from the system properties (user value when given),
+    ''' viscosity by Sutherland's law.
+    ''' </summary>
+    Private Sub SetupFluidModel()
+        Dim MW As Double
+        Dim FluidName As String = ""
+
+        MW = 0
+        If SystemData.NumberOfProjectFluids >= 1 Then
+            Try
+                MW = SystemData.ProjectFluid(1).MolecularWeight
+                FluidName = SystemData.ProjectFluid(1).FluidName
+            Catch ex As Exception
+                MW = 0
+            End Try
+        End If
+        If InStr(FluidName, "nitrogen", CompareMethod.Text) > 0 Then
+            If MW <= 0 Then MW = 28.0134
+            FluidMuRef = 0.00001663
+            FluidSutherlandS = 107
+        Else
+            'air and air-like gases
+            If MW <= 0 Then MW = 28.9647
+            FluidMuRef = 0.00001716
+            FluidSutherlandS = 110.4
+        End If
+        FluidRg = R_UNIVERSAL / MW
+
+        If SystemData.GammaUser > 1 Then
+            FluidGamma = SystemData.GammaUser
+        Else
+            FluidGamma = 1.4
+        End If
+    End Sub
+
+    ''' <summary>Dynamic viscosity in lbm/ft-sec at a temperature in deg. R.</summary>
+    Private Function GasViscosity(ByVal TdegR As Double) As Double
+        Dim TK As Double = TdegR / 1.8
+        If TK <= 0 Then TK = 288.15
+        Return FluidMuRef * (TK / 273.15) ^ 1.5 * (273.15 + FluidSutherlandS) / (TK + FluidSutherlandS) * 0.671969
+    End Function
+
+    ''' <summary>Constant-pressure specific heat, Btu/lbm-R.</summary>
+    Friend Function GasCp() As Double
+        Return FluidGamma * FluidRg / (FluidGamma - 1) / FT_LBF_PER_BTU
+    End Function
+
+    ''' <summary>
+    ''' Builds nodes and elements. Each junction has one node; a junction with two pipes and a
+    ''' loss (valve) gets a second node so that its loss is an element between its inlet and
+    ''' outlet side. Tanks and assigned-pressure junctions fix their node pressure; assigned-flow
+    ''' junctions add an external flow.
+    ''' </summary>
+    Private Function BuildNetwork(ByRef Msg As String) As Boolean
+        Dim j, p, n, e As Integer
+        Dim K As Double
+        Dim InPipe, OutPipe As Integer
+        Dim PSum As Double, TSum As Double
+        Dim NumFixed As Integer
+        Dim Reached() As Boolean
+        Dim Changed As Boolean
+
+        Msg = ""
+        ReDim JctNodeIn(MaxJctIndex)
+        ReDim JctNodeOut(MaxJctIndex)
+        ReDim NodeP(2 * MaxJctIndex + 1)
+        ReDim NodeT(2 * MaxJctIndex + 1)
+        ReDim NodeFixed(2 * MaxJctIndex + 1)
+        ReDim NodeFlowIn(2 * MaxJctIndex + 1)
+        ReDim NodeFlowInT(2 * MaxJctIndex + 1)
+        ReDim NodeElev(2 * MaxJctIndex + 1)
+        ReDim NodeJct(2 * MaxJctIndex + 1)
+        ReDim NodeActive(2 * MaxJctIndex + 1)
+        ReDim NodeEqn(2 * MaxJctIndex + 1)
+        ReDim ElemKind(MaxPipeIndex + MaxJctIndex + 1)
+        ReDim ElemObj(MaxPipeIndex + MaxJctIndex + 1)
+        ReDim ElemFrom(MaxPipeIndex + MaxJctIndex + 1)
+        ReDim ElemTo(MaxPipeIndex + MaxJctIndex + 1)
+        ReDim ElemK(MaxPipeIndex + MaxJctIndex + 1)
+        ReDim ElemArea(MaxPipeIndex + MaxJctIndex + 1)
+        ReDim ElemMdot(MaxPipeIndex + MaxJctIndex + 1)
+        ReDim ElemFf(MaxPipeIndex + MaxJctIndex + 1)
+        ReDim PipeElem(MaxPipeIndex)
+        NumNodes = 0
+        NumElems = 0
+
+        'nodes
+        For j = 1 To MaxJctIndex
+            If JctObj(j) Is Nothing Then Continue For
+            NumNodes += 1
+            n = NumNodes
+            JctNodeIn(j) = n
+            JctNodeOut(j) = n
+            NodeJct(n) = j
+            NodeElev(n) = JctObj(j).JctElevation(1)
+            NodeT(n) = 0
+            Select Case JctObj(j).JctType
+                Case JunctionTypeEnum.TANK
+                    NodeFixed(n) = True
+                    NodeP(n) = JctObj(j).JTank.SurfacePressureSolver
+                    NodeT(n) = JctObj(j).JTank.TemperatureSolver
+                Case JunctionTypeEnum.PRESSURE_KNOWN
+                    NodeFixed(n) = True
+                    NodeP(n) = JctObj(j).JPresKnown.PressureSolver
+                    NodeT(n) = JctObj(j).JPresKnown.TemperatureSolver
+                Case JunctionTypeEnum.FLOW_KNOWN
+                    With JctObj(j).JFlowKnown
+                        If .Position = 1 Then
+                            NodeFlowIn(n) = -.FlowSolver
+                        Else
+                            NodeFlowIn(n) = .FlowSolver
+                        End If
+                        NodeFlowInT(n) = .TemperatureSolver
+                    End With
+            End Select
+            If NodeFixed(n) Then
+                NumFixed += 1
+                PSum += NodeP(n)
+                If NodeT(n) > 0 Then TSum += NodeT(n)
+            End If
+        Next j
+
+        If NumFixed = 0 Then
+            Msg = "The model has no tank or assigned pressure junction. At least one known pressure is needed to solve the model."
+            Return False
+        End If
+
+        'junction loss elements (two-pipe junctions with a loss)
+        For j = 1 To MaxJctIndex
+            If JctObj(j) Is Nothing Then Continue For
+            If JctObj(j).NumberOfPipes <> 2 Then Continue For
+            If NodeFixed(JctNodeIn(j)) Then Continue For
+            K = JunctionLossK(j)
+            If K > 0 Or JctObj(j).SpecialConditionSolver <> 0 Then
+                InPipe = JctObj(j).PipeIndex(1)
+                OutPipe = JctObj(j).PipeIndex(2)
+                If PipeObj(OutPipe).DownstreamJctIndex = j And PipeObj(InPipe).UpstreamJctIndex = j Then
+                    InPipe = JctObj(j).PipeIndex(2)
+                    OutPipe = JctObj(j).PipeIndex(1)
+                End If
+                NumNodes += 1
+                JctNodeOut(j) = NumNodes
+                NodeJct(NumNodes) = j
+                NodeElev(NumNodes) = JctObj(j).JctElevation(2)
+                'the second node belongs to the outlet pipe
+                If JctObj(j).SpecialConditionSolver = 0 Then
+                    NumElems += 1
+                    ElemKind(NumElems) = 2
+                    ElemObj(NumElems) = j
+                    ElemFrom(NumElems) = JctNodeIn(j)
+                    ElemTo(NumElems) = JctNodeOut(j)
+                    ElemK(NumElems) = K
+                    ElemArea(NumElems) = Math.Min(PipeObj(InPipe).Area(diaChangeEnum.diaSolver), PipeObj(OutPipe).Area(diaChangeEnum.diaSolver))
+                End If
+            End If
+        Next j
+
+        'pipe elements
+        For p = 1 To MaxPipeIndex
+            If PipeObj(p) Is Nothing Then Continue For
+            With PipeObj(p)
+                If .UpstreamJctIndex <= 0 Or .DownstreamJctIndex <= 0 Then
+                    Msg = "Pipe " & ToSTR(.Number) & " is not connected at both ends."
+                    Return False
+                End If
+                If .SpecialConditionSolver <> 0 Then Continue For
+                If JctObj(.UpstreamJctIndex).SpecialConditionSolver <> 0 And JctObj(.UpstreamJctIndex).NumberOfPipes <> 2 Then Continue For
+                If JctObj(.DownstreamJctIndex).SpecialConditionSolver <> 0 And JctObj(.DownstreamJctIndex).NumberOfPipes <> 2 Then Continue For
+                NumElems += 1
+                e = NumElems
+                ElemKind(e) = 1
+                ElemObj(e) = p
+                PipeElem(p) = e
+                ElemFrom(e) = PipeEndNode(p, .UpstreamJctIndex)
+                ElemTo(e) = PipeEndNode(p, .DownstreamJctIndex)
+                ElemArea(e) = .Area(diaChangeEnum.diaSolver)
+                ElemK(e) = PipeFittingsK(p)
+            End With
+        Next p
+
+        'nodes reached from a known pressure through open elements
+        ReDim Reached(NumNodes)
+        For n = 1 To NumNodes
+            Reached(n) = NodeFixed(n)
+        Next n
+        Do
+            Changed = False
+            For e = 1 To NumElems
+                If Reached(ElemFrom(e)) <> Reached(ElemTo(e)) Then
+                    Reached(ElemFrom(e)) = True
+                    Reached(ElemTo(e)) = True
+                    Changed = True
+                End If
+            Next e
+        Loop While Changed
+
+        For n = 1 To NumNodes
+            NodeActive(n) = Reached(n)
+            If Not Reached(n) Then
+                For e = 1 To NumElems
+                    If ElemFrom(e) = n Or ElemTo(e) = n Then
+                        Msg = "Junction " & ToSTR(JctObj(NodeJct(n)).Number) & " is in a part of the model that has no tank or assigned pressure junction."
+                        Return False
+                    End If
+                Next e
+                If NodeFlowIn(n) <> 0 Then
+                    Msg = "Assigned flow junction " & ToSTR(JctObj(NodeJct(n)).Number) & " is not connected to the rest of the model."
+                    Return False
+                End If
+            End If
+        Next n
+
+        'initial guesses
+        Dim PAvg As Double = PSum / NumFixed
+        Dim TAvg As Double
+        If TSum > 0 Then
+            TAvg = TSum / NumFixed
+        ElseIf SolutionData.IsothermalTemperatureDegR > 0 Then
+            TAvg = SolutionData.IsothermalTemperatureDegR
+        Else
+            TAvg = 527.67
+        End If
+        For n = 1 To NumNodes
+            If NodeT(n) <= 0 Then NodeT(n) = TAvg
+            If NodeFlowIn(n) > 0 And NodeFlowInT(n) <= 0 Then NodeFlowInT(n) = TAvg
+            If Not NodeFixed(n) Then NodeP(n) = PAvg
+        Next n
+        For e = 1 To NumElems
+            ElemFf(e) = 0.02
+            ElemMdot(e) = 0
+        Next e
+        Call InitialPressureGuess()
+
+        Return True
+    End Function
+
+    ''' <summary>Node at the end of pipe PipeIndex that touches junction JctIndex.</summary>
+    Private Function PipeEndNode(ByVal PipeIndex As Integer, ByVal JctIndex As Integer) As Integer
+        If JctNodeOut(JctIndex) = JctNodeIn(JctIndex) Then Return JctNodeIn(JctIndex)
+        'two-node junction: the pipe that flows into the junction by its own direction is on the inlet side
+        Dim InPipe As Integer = JctObj(JctIndex).PipeIndex(1)
+        Dim OutPipe As Integer = JctObj(JctIndex).PipeIndex(2)
+        If PipeObj(OutPipe).DownstreamJctIndex = JctIndex And PipeObj(InPipe).UpstreamJctIndex = JctIndex Then
+            InPipe = JctObj(JctIndex).PipeIndex(2)
+        End If
+        If PipeIndex = InPipe Then
+            Return JctNodeIn(JctIndex)
+        Else
+            Return JctNodeOut(JctIndex)
+        End If
+    End Function
+
+    ''' <summary>
+    ''' Loss factor K of a two-pipe junction, referenced to the smaller connected pipe area. Valves
+    ''' and check valves give K directly or through Cv or Kv (K = 891 d^4 / Cv^2 with d in inches);
+    ''' area changes and heat exchangers with a loss coefficient give their solver loss value. Other
+    ''' junction types join their pipes without a loss.
+    ''' </summary>
+    Private Function JunctionLossK(ByVal j As Integer) As Double
+        Dim K As Double = 0
+        Dim Cv As Double
+        Dim dIn As Double
+        Dim A As Double
+
+        With JctObj(j)
+            Select Case .JctType
+                Case JunctionTypeEnum.VALVE
+                    A = Math.Min(PipeObj(.PipeIndex(1)).Area(diaChangeEnum.diaSolver), PipeObj(.PipeIndex(2)).Area(diaChangeEnum.diaSolver))
+                    dIn = Math.Sqrt(4 * A / Math.PI) * 12
+                    Select Case .JValve.LossType
+                        Case 0 'Cv
+                            Cv = .JValve.LossValue(diaChangeEnum.diaSolver)
+                            If Cv > 0 Then K = 891.0# * dIn ^ 4 / Cv ^ 2
+                        Case 7 'Kv
+                            Cv = Kv_To_Cv(.JValve.LossValue(diaChangeEnum.diaSolver))
+                            If Cv > 0 Then K = 891.0# * dIn ^ 4 / Cv ^ 2
+                        Case Else 'K referenced to the valve base area
+                            K = .JValve.LossValue(diaChangeEnum.diaSolver)
+                            If .JValve.BaseAreaSqFt > 0 And A > 0 Then K = K * (A / .JValve.BaseAreaSqFt) ^ 2
+                    End Select
+                Case JunctionTypeEnum.CHECK_VALVE
+                    A = Math.Min(PipeObj(.PipeIndex(1)).Area(diaChangeEnum.diaSolver), PipeObj(.PipeIndex(2)).Area(diaChangeEnum.diaSolver))
+                    dIn = Math.Sqrt(4 * A / Math.PI) * 12
+                    Select Case .JCheckValve.LossType
+                        Case 0 'Cv
+                            Cv = .JCheckValve.LossValue(diaChangeEnum.diaSolver)
+                            If Cv > 0 Then K = 891.0# * dIn ^ 4 / Cv ^ 2
+                        Case 7 'Kv
+                            Cv = Kv_To_Cv(.JCheckValve.LossValue(diaChangeEnum.diaSolver))
+                            If Cv > 0 Then K = 891.0# * dIn ^ 4 / Cv ^ 2
+                        Case Else
+                            K = .JCheckValve.LossValue(diaChangeEnum.diaSolver)
+                    End Select
+                Case JunctionTypeEnum.AREA_CHANGE
+                    K = .JAreaChange.LossValue(diaChangeEnum.diaSolver)
+                Case JunctionTypeEnum.HEAT_EXCH
+                    If .JHeatExch.LossType = 1 Then K = .JHeatExch.LossValue(diaChangeEnum.diaSolver)
+            End Select
+        End With
+        If K < 0 Then K = 0
+        Return K
+    End Function
+
+    ''' <summary>Sum of the fitting and loss factors of a pipe (dimensionless K).</summary>
+    Private Function PipeFittingsK(ByVal p As Integer) As Double
+        Try
+            If PipeObj(p).AddLossObj IsNot Nothing AndAlso PipeObj(p).AddLossObj.NumAddLosses > 0 Then
+                Return PipeObj(p).AddLossObj.CalcTotalK(False, p)
+            End If
+        Catch ex As Exception
+            WriteLog(ex)
+        End Try
+        Return 0
+    End Function
+
+    ''' <summary>
+    ''' Starting pressures: the free nodes are relaxed to the conductance-weighted average of their
+    ''' neighbours (a linear network with the fixed pressures as boundaries).
+    ''' </summary>
+    Private Sub InitialPressureGuess()
+        Dim Sweep, e, n As Integer
+        Dim SumCP(), SumC() As Double
+        Dim C As Double
+
+        For Sweep = 1 To 200
+            ReDim SumCP(NumNodes)
+            ReDim SumC(NumNodes)
+            For e = 1 To NumElems
+                C = ElementConductance(e)
+                SumCP(ElemFrom(e)) += C * NodeP(ElemTo(e))
+                SumC(ElemFrom(e)) += C
+                SumCP(ElemTo(e)) += C * NodeP(ElemFrom(e))
+                SumC(ElemTo(e)) += C
+            Next e
+            For n = 1 To NumNodes
+                If Not NodeFixed(n) And SumC(n) > 0 Then NodeP(n) = SumCP(n) / SumC(n)
+            Next n
+        Next Sweep
+    End Sub
+
+    Private Function ElementConductance(ByVal e As Integer) As Double
+        Dim R As Double
+        If ElemKind(e) = 1 Then
+            With PipeObj(ElemObj(e))
+                R = 0.02 * .LengthTotalFeet / Math.Max(.IDFeet(diaChangeEnum.diaSolver), 0.000001) + ElemK(e)
+            End With
+        Else
+            R = ElemK(e)
+        End If
+        If R < 0.01 Then R = 0.01
+        Return ElemArea(e) / Math.Sqrt(R)
+    End Function
+
+    ''' <summary>
+    ''' Darcy friction factor: 64/Re for laminar flow (Re below 2300), Colebrook-White for
+    ''' turbulent flow (Re above 4000), and a straight line between the two in the transition.
+    ''' </summary>
+    Public Function FrictionFactor(ByVal Re As Double, ByVal RelRough As Double) As Double
+        Dim FLam, FTurb, X As Double
+        If Re < 0.000001 Then Re = 0.000001
+        If Re <= 2300 Then Return 64 / Re
+        FTurb = Colebrook(Math.Max(Re, 4000), RelRough)
+        If Re >= 4000 Then Return FTurb
+        FLam = 64 / 2300
+        X = (Re - 2300) / (4000 - 2300)
+        Return FLam + X * (FTurb - FLam)
+    End Function
+
+    ''' <summary>Colebrook-White: 1/sqrt(f) = -2 log10(e/D/3.7 + 2.51/(Re sqrt(f))), iterated.</summary>
+    Private Function Colebrook(ByVal Re As Double, ByVal RelRough As Double) As Double
+        Dim InvSqrtF, Last As Double
+        Dim i As Integer
+        InvSqrtF = 1 / Math.Sqrt(0.02)
+        For i = 1 To 50
+            Last = InvSqrtF
+            InvSqrtF = -2 * Math.Log10(RelRough / 3.7 + 2.51 * InvSqrtF / Re)
+            If Math.Abs(InvSqrtF - Last) < 0.0000000001 Then Exit For
+        Next i
+        Return 1 / (InvSqrtF * InvSqrtF)
+    End Function
+
+    ''' <summary>
+    ''' Mass flow (lbm/sec, positive from ElemFrom to ElemTo) through element e for the end
+    ''' pressures Pa and Pb (psia). Pipes follow isothermal compressible flow with friction,
+    ''' fittings, acceleration and the weight of the gas:
+    '''   Pa^2 - Pb^2 - 2 Pm^2 dz/(R T) = (G^2 R T / gc) (f L/D + K + 2 ln(Pup/Pdown)),  G = mdot / A
+    ''' with the friction factor iterated on the Reynolds number. A junction loss uses
+    ''' dP = K G^2 / (2 rho_up gc).
+    ''' </summary>
+    Private Function ElementFlow(ByVal e As Integer, ByVal Pa As Double, ByVal Pb As Double, ByRef Ff As Double) As Double
+        Dim PaF, PbF, PmF, S, Den, Tup, Mdot, MdotOld, Re, Mu, D, L, Eps, A, Dz, RhoUp As Double
+        Dim Sgn As Double
+        Dim Iter As Integer
+
+        A = ElemArea(e)
+        If A <= 0 Then Return 0
+        PaF = Math.Max(Pa, 0.0001) * 144
+        PbF = Math.Max(Pb, 0.0001) * 144
+
+        If ElemKind(e) = 2 Then
+            If ElemK(e) <= 0 Then Return 0
+            If PaF >= PbF Then
+                Tup = NodeT(ElemFrom(e))
+                RhoUp = PaF / (FluidRg * Tup)
+                Return A * Math.Sqrt(2 * RhoUp * GC * (PaF - PbF) / ElemK(e))
+            Else
+                Tup = NodeT(ElemTo(e))
+                RhoUp = PbF / (FluidRg * Tup)
+                Return -A * Math.Sqrt(2 * RhoUp * GC * (PbF - PaF) / ElemK(e))
+            End If
+        End If
+
+        With PipeObj(ElemObj(e))
+            D = .IDFeet(diaChangeEnum.diaSolver)
+            L = .LengthTotalFeet
+            Eps = .eps(diaChangeEnum.diaSolver)
+            Dz = .PipeElevationFeet(2) - .PipeElevationFeet(1)
+        End With
+        If D <= 0 Then Return 0
+
+        PmF = (PaF + PbF) / 2
+        If NodeP(ElemFrom(e)) >= NodeP(ElemTo(e)) Then
+            Tup = NodeT(ElemFrom(e))
+        Else
+            Tup = NodeT(ElemTo(e))
+        End If
+        S = PaF * PaF - PbF * PbF - 2 * PmF * PmF * Dz / (FluidRg * Tup)
+        Sgn = Math.Sign(S)
+        If Sgn = 0 Then
+            Return 0
+        End If
+        Mu = GasViscosity(Tup)
+
+        If Ff <= 0 Then Ff = 0.02
+        Mdot = 0
+        For Iter = 1 To 50
+            Den = Ff * L / D + ElemK(e)
+            If Sgn > 0 Then
+                Den += 2 * Math.Log(PaF / PbF)
+            Else
+                Den += 2 * Math.Log(PbF / PaF)
+            End If
+            If Den < 0.000001 Then Den = 0.000001
+            MdotOld = Mdot
+            Mdot = A * Math.Sqrt(Math.Abs(S) * GC / (FluidRg * Tup * Den))
+            Re = Mdot * D / (A * Mu)
+            Ff = FrictionFactor(Re, Eps / D)
+            If Iter > 1 AndAlso Math.Abs(Mdot - MdotOld) <= 0.0000000001 + 0.00000001 * Mdot Then Exit For
+        Next Iter
+
+        Return Sgn * Mdot
+    End Function
+
+    ''' <summary>
+    ''' Newton iteration on the free node pressures. Each iteration computes the element flows,
+    ''' the mass imbalance at every free node, the Jacobian of the imbalances by central
+    ''' differences, and a damped pressure correction; then the stagnation temperatures are
+    ''' updated by an energy balance. Converged when the largest relative pressure change is
+    ''' within the pressure tolerance and the largest node imbalance, relative to the flow through
+    ''' the node, is within the flow tolerance (SolutionData).
+    ''' </summary>
+    Private Sub SolveNetwork(ByVal ShowProgress As Boolean)
+        Dim NumEqn, i, n, e, Iter, MaxIter As Integer
+        Dim Jac(,) As Double
+        Dim Res() As Double
+        Dim dP() As Double
+        Dim dmA, dmB, h, Ff, Scale, MaxRelDP, MaxRelRes, RelTolP, RelTolF, Relax As Double
+        Dim NodeThru() As Double
+        Dim MaxRelDPNode, MaxRelResNode As Integer
+
+        NumEqn = 0
+        For n = 1 To NumNodes
+            If NodeActive(n) And Not NodeFixed(n) Then
+                NumEqn += 1
+                NodeEqn(n) = NumEqn
+            Else
+                NodeEqn(n) = 0
+            End If
+        Next n
+
+        RelTolP = SolutionData.RelPressure
+        If RelTolP <= 0 Then RelTolP = 0.00001
+        RelTolF = SolutionData.RelFlow
+        If RelTolF <= 0 Then RelTolF = 0.00001
+        MaxIter = SolutionData.MaxIterations
+        If MaxIter <= 0 Then MaxIter = 500
+        Relax = SolutionData.PressureRelaxation
+        If Relax <= 0 Or Relax > 1 Then Relax = 1
+
+        For Iter = 1 To MaxIter
+            SolverIterations = Iter
+
+            'element flows at the current pressures
+            For e = 1 To NumElems
+                ElemMdot(e) = ElementFlow(e, NodeP(ElemFrom(e)), NodeP(ElemTo(e)), ElemFf(e))
+            Next e
+            Call BalanceEnergy()
+
+            ReDim Res(NumEqn)
+            ReDim NodeThru(NumNodes)
+            ReDim Jac(NumEqn, NumEqn)
+            ReDim dP(NumEqn)
+            For n = 1 To NumNodes
+                If NodeEqn(n) > 0 Then
+                    Res(NodeEqn(n)) = NodeFlowIn(n)
+                    NodeThru(n) = Math.Abs(NodeFlowIn(n))
+                End If
+            Next n
+            For e = 1 To NumElems
+                Dim a As Integer = ElemFrom(e)
+                Dim b As Integer = ElemTo(e)
+                If NodeEqn(a) > 0 Then Res(NodeEqn(a)) -= ElemMdot(e) : NodeThru(a) += Math.Abs(ElemMdot(e))
+                If NodeEqn(b) > 0 Then Res(NodeEqn(b)) += ElemMdot(e) : NodeThru(b) += Math.Abs(ElemMdot(e))
+
+                Ff = ElemFf(e)
+                h = Math.Max(0.000001 * NodeP(a), 0.0000001)
+                dmA = (ElementFlow(e, NodeP(a) + h, NodeP(b), Ff) - ElementFlow(e, NodeP(a) - h, NodeP(b), Ff)) / (2 * h)
+                h = Math.Max(0.000001 * NodeP(b), 0.0000001)
+                dmB = (ElementFlow(e, NodeP(a), NodeP(b) + h, Ff) - ElementFlow(e, NodeP(a), NodeP(b) - h, Ff)) / (2 * h)
+                'Res(a) = ... - m ; Res(b) = ... + m
+                If NodeEqn(a) > 0 Then
+                    Jac(NodeEqn(a), NodeEqn(a)) -= dmA
+                    If NodeEqn(b) > 0 Then Jac(NodeEqn(a), NodeEqn(b)) -= dmB
+                End If
+                If NodeEqn(b) > 0 Then
+                    Jac(NodeEqn(b), NodeEqn(b)) += dmB
+                    If NodeEqn(a) > 0 Then Jac(NodeEqn(b), NodeEqn(a)) += dmA
+                End If
+            Next e
+
+            'convergence of the flow balance
+            MaxRelRes = 0
+            MaxRelResNode = 0
+            For n = 1 To NumNodes
+                If NodeEqn(n) > 0 Then
+                    Scale = NodeThru(n) / 2
+                    If Scale < 0.000000001 Then Scale = 0.000000001
+                    If Math.Abs(Res(NodeEqn(n))) / Scale > MaxRelRes Then
+                        MaxRelRes = Math.Abs(Res(NodeEqn(n))) / Scale
+                        MaxRelResNode = n
+                    End If
+                End If
+            Next n
+
+            'Newton step J dP = -Res
+            MaxRelDP = 0
+            MaxRelDPNode = 0
+            If NumEqn > 0 Then
+                For i = 1 To NumEqn
+                    dP(i) = -Res(i)
+                    If Jac(i, i) = 0 Then Jac(i, i) = -0.000000000001
+                Next i
+                If Not SolveLinear(Jac, dP, NumEqn) Then
+                    SolverError = SolverErrorEnum.NETWORK_ERROR
+                    Exit Sub
+                End If
+                'damping keeps pressures positive and steps within 30 percent
+                Dim Damp As Double = 1
+                For n = 1 To NumNodes
+                    If NodeEqn(n) > 0 Then
+                        If Math.Abs(dP(NodeEqn(n))) > 0.3 * NodeP(n) Then
+                            Damp = Math.Min(Damp, 0.3 * NodeP(n) / Math.Abs(dP(NodeEqn(n))))
+                        End If
+                    End If
+                Next n
+                Damp = Damp * Relax
+                For n = 1 To NumNodes
+                    If NodeEqn(n) > 0 Then
+                        Dim Change As Double = Damp * dP(NodeEqn(n))
+                        If Math.Abs(Change) / NodeP(n) > MaxRelDP Then
+                            MaxRelDP = Math.Abs(Change) / NodeP(n)
+                            MaxRelDPNode = n
+                        End If
+                        NodeP(n) += Change
+                    End If
+                Next n
+            End If
+
+            SolverMaxRelPressureChange = MaxRelDP
+            SolverMaxRelFlowImbalance = MaxRelRes
+            Call AddHistory("P", Iter, MaxRelDP, MaxRelDPNode)
+            Call AddHistory("F", Iter, MaxRelRes, MaxRelResNode)
+
+            If ShowProgress Then
+                FORMIterate.ShowIteration(Iter, MaxIter, MaxRelDP, RelTolP, MaxRelRes, RelTolF)
+                System.Windows.Forms.Application.DoEvents()
+                If FORMIterate.CancelRequested Then CancelRequested = True
+            End If
+            If CancelRequested Then
+                SolverError = SolverErrorEnum.CANCEL_SOLVER
+                Exit Sub
+            End If
+
+            If MaxRelDP <= RelTolP And MaxRelRes <= RelTolF And Iter > 1 Then
+                'final flows and temperatures at the converged pressures
+                For e = 1 To NumElems
+                    ElemMdot(e) = ElementFlow(e, NodeP(ElemFrom(e)), NodeP(ElemTo(e)), ElemFf(e))
+                Next e
+                Call BalanceEnergy()
+                SolverConverged = True
+                Exit Sub
+            End If
+        Next Iter
+
+        SolverError = SolverErrorEnum.NOT_CONVERGED
+    End Sub
+
+    ''' <summary>
+    ''' Energy balance with adiabatic pipes: the stagnation temperature of a free node is the
+    ''' flow-weighted mean of the stagnation temperatures of all streams entering it. Repeated
+    ''' until the temperatures settle (a node's inflow may come from another free node).
+    ''' </summary>
+    Private Sub BalanceEnergy()
+        Dim Sweep, n, e As Integer
+        Dim SumM(), SumMT() As Double
+        Dim MaxChange, NewT As Double
+
+        For Sweep = 1 To NumNodes + 2
+            ReDim SumM(NumNodes)
+            ReDim SumMT(NumNodes)
+            For n = 1 To NumNodes
+                If NodeFlowIn(n) > 0 Then
+                    SumM(n) += NodeFlowIn(n)
+                    SumMT(n) += NodeFlowIn(n) * NodeFlowInT(n)
+                End If
+            Next n
+            For e = 1 To NumElems
+                If ElemMdot(e) > 0 Then
+                    SumM(ElemTo(e)) += ElemMdot(e)
+                    SumMT(ElemTo(e)) += ElemMdot(e) * NodeT(ElemFrom(e))
+                ElseIf ElemMdot(e) < 0 Then
+                    SumM(ElemFrom(e)) -= ElemMdot(e)
+                    SumMT(ElemFrom(e)) -= ElemMdot(e) * NodeT(ElemTo(e))
+                End If
+            Next e
+            MaxChange = 0
+            For n = 1 To NumNodes
+                If Not NodeFixed(n) And SumM(n) > 0 Then
+                    NewT = SumMT(n) / SumM(n)
+                    MaxChange = Math.Max(MaxChange, Math.Abs(NewT - NodeT(n)))
+                    NodeT(n) = NewT
+                End If
+            Next n
+            If MaxChange < 0.000001 Then Exit For
+        Next Sweep
+    End Sub
+
+    ''' <summary>Gaussian elimination with partial pivoting; B is replaced by the solution.</summary>
+    Private Function SolveLinear(ByRef A(,) As Double, ByRef B() As Double, ByVal N As Integer) As Boolean
+        Dim i, j, k, PivotRow As Integer
+        Dim Big, Factor, Tmp As Double
+
+        For k = 1 To N
+            Big = 0
+            PivotRow = k
+            For i = k To N
+                If Math.Abs(A(i, k)) > Big Then
+                    Big = Math.Abs(A(i, k))
+                    PivotRow = i
+                End If
+            Next i
+            If Big = 0 Then Return False
+            If PivotRow <> k Then
+                For j = 1 To N
+                    Tmp = A(k, j) : A(k, j) = A(PivotRow, j) : A(PivotRow, j) = Tmp
+                Next j
+                Tmp = B(k) : B(k) = B(PivotRow) : B(PivotRow) = Tmp
+            End If
+            For i = k + 1 To N
+                If A(i, k) <> 0 Then
+                    Factor = A(i, k) / A(k, k)
+                    For j = k To N
+                        A(i, j) -= Factor * A(k, j)
+                    Next j
+                    B(i) -= Factor * B(k)
+                End If
+            Next i
+        Next k
+        For i = N To 1 Step -1
+            Tmp = B(i)
+            For j = i + 1 To N
+                Tmp -= A(i, j) * B(j)
+            Next j
+            B(i) = Tmp / A(i, i)
+        Next i
+        Return True
+    End Function
+
+    Private Sub AddHistory(ByVal HType As String, ByVal Iter As Integer, ByVal MaxRel As Double, ByVal Node As Integer)
+        If SolutionData.KeepHistory = 0 And HistoryNumber >= 1000 Then Exit Sub
+        HistoryNumber += 1
+        If HistoryNumber > History.GetUpperBound(0) Then ReDim Preserve History(HistoryNumber + 100)
+        With History(HistoryNumber)
+            .HType = HType
+            .Flow_Total = Iter
+            .P_Total = Iter
+            .P_Local = 0
+            .TH_Total = Iter
+            .TH_Local = 0
+            .MaxResAbs = MaxRel
+            .MaxResRel = MaxRel
+            If Node > 0 Then
+                .MaxJctAbs = JctObj(NodeJct(Node)).Number
+                .MaxJctRel = .MaxJctAbs
+            End If
+        End With
+    End Sub
+
+    ''' <summary>
+    ''' Puts the converged solution into PipeResults and JctResults and into the output members of
+    ''' the pipe and junction objects, then sets the leg data.
+    ''' </summary>
+    Private Sub StoreResults()
+        Dim p, j, e, n As Integer
+        Dim Cp As Double = GasCp()
+
+        ReDim PipeResults(MaxPipeIndex)
+        ReDim JctResults(MaxJctIndex)
+
+        For p = 1 To MaxPipeIndex
+            If PipeObj(p) Is Nothing Then Continue For
+            e = PipeElem(p)
+            With PipeResults(p)
+                Dim Node1 As Integer = PipeEndNode(p, PipeObj(p).UpstreamJctIndex)
+                Dim Node2 As Integer = PipeEndNode(p, PipeObj(p).DownstreamJctIndex)
+                .PStag1 = NodeP(Node1)
+                .PStag2 = NodeP(Node2)
+                .Closed = (e = 0)
+                If e > 0 Then
+                    .Mdot = ElemMdot(e)
+                    .Ff = ElemFf(e)
+                    .KFittings = ElemK(e)
+                    If .Mdot >= 0 Then
+                        .TStag1 = NodeT(Node1)
+                    Else
+                        .TStag1 = NodeT(Node2)
+                    End If
+                Else
+                    .Mdot = 0
+                    .TStag1 = NodeT(Node1)
+                End If
+                .TStag2 = .TStag1
+                Dim A As Double = PipeObj(p).Area(diaChangeEnum.diaSolver)
+                Call StaticState(.Mdot, A, .PStag1, .TStag1, .PStatic1, .TStatic1, .Rho1, .Vel1, .Mach1, .Sonic1)
+                Call StaticState(.Mdot, A, .PStag2, .TStag2, .PStatic2, .TStatic2, .Rho2, .Vel2, .Mach2, .Sonic2)
+                .Mu = GasViscosity(.TStag1)
+                Dim D As Double = PipeObj(p).IDFeet(diaChangeEnum.diaSolver)
+                If A > 0 And .Mu > 0 Then .Re = Math.Abs(.Mdot) * D / (A * .Mu)
+                If .Mdot = 0 Then .Ff = 0
+                'split of the stagnation pressure drop
+                Dim RhoAvg As Double = (.Rho1 + .Rho2) / 2
+                Dim Dz As Double = PipeObj(p).PipeElevationFeet(2) - PipeObj(p).PipeElevationFeet(1)
+                Dim VAvg As Double = (.Vel1 + .Vel2) / 2
+                .DPGravity = RhoAvg * Dz * (G / GC) / 144
+                If D > 0 Then .DPFriction = Math.Sign(.Mdot) * .Ff * PipeObj(p).LengthTotalFeet / D * RhoAvg * VAvg * VAvg / (2 * GC) / 144
+                .DPFittings = Math.Sign(.Mdot) * .KFittings * RhoAvg * VAvg * VAvg / (2 * GC) / 144
+            End With
+
+            With PipeObj(p)
+                .OutputFlowPipe = PipeResults(p).Mdot
+                .OutputPressureStag(1) = PipeResults(p).PStag1
+                .OutputPressureStag(2) = PipeResults(p).PStag2
+                .OutputPressureStatic(1) = PipeResults(p).PStatic1
+                .OutputPressureStatic(2) = PipeResults(p).PStatic2
+                .OutputTemperatureStag(1) = PipeResults(p).TStag1
+                .OutputTemperatureStag(2) = PipeResults(p).TStag2
+                .OutputTemperatureStatic(1) = PipeResults(p).TStatic1
+                .OutputTemperatureStatic(2) = PipeResults(p).TStatic2
+                .OutputRhoStatic(1) = PipeResults(p).Rho1
+                .OutputRhoStatic(2) = PipeResults(p).Rho2
+                .OutputMachNumber(1) = PipeResults(p).Mach1
+                .OutputMachNumber(2) = PipeResults(p).Mach2
+                .OutputASonic(1) = PipeResults(p).Sonic1
+                .OutputASonic(2) = PipeResults(p).Sonic2
+                .OutputEnthalpyStag(1) = Cp * PipeResults(p).TStag1
+                .OutputEnthalpyStag(2) = Cp * PipeResults(p).TStag2
+                .OutputRg(1) = FluidRg
+                .OutputRg(2) = FluidRg
+                .OutputGamma(1) = FluidGamma
+                .OutputGamma(2) = FluidGamma
+                .OutputZ(1) = 1
+                .OutputZ(2) = 1
+            End With
+        Next p
+
+        For j = 1 To MaxJctIndex
+            If JctObj(j) Is Nothing Then Continue For
+            With JctResults(j)
+                n = JctNodeIn(j)
+                .PStagIn = NodeP(n)
+                .TStagIn = NodeT(n)
+                .PStagOut = NodeP(JctNodeOut(j))
+                .TStagOut = NodeT(JctNodeOut(j))
+                .PStaticIn = .PStagIn
+                .PStaticOut = .PStagOut
+                .TStaticIn = .TStagIn
+                .TStaticOut = .TStagOut
+                .RhoIn = .PStagIn * 144 / (FluidRg * .TStagIn)
+                .K = 0
+                If JctNodeOut(j) <> JctNodeIn(j) Then .K = JunctionLossK(j)
+                'flow balance: net flow leaving the junction into its pipes is the external flow
+                Dim k As Integer
+                Dim MIn As Double = 0, MOut As Double = 0
+                For k = 1 To JctObj(j).NumberOfPipes
+                    Dim pp As Integer = JctObj(j).PipeIndex(k)
+                    If pp <= 0 Then Continue For
+                    Dim m As Double = PipeResults(pp).Mdot
+                    If PipeObj(pp).UpstreamJctIndex = j Then m = -m 'flow out of the junction counts negative
+                    If m > 0 Then
+                        MIn += m
+                        'static state at the end of the pipe entering the junction
+                        If PipeObj(pp).DownstreamJctIndex = j Then
+                            .PStaticIn = PipeResults(pp).PStatic2
+                            .TStaticIn = PipeResults(pp).TStatic2
+                        Else
+                            .PStaticIn = PipeResults(pp).PStatic1
+                            .TStaticIn = PipeResults(pp).TStatic1
+                        End If
+                    Else
+                        MOut -= m
+                    End If
+                Next k
+                .MdotNet = MOut - MIn
+                .MdotThru = Math.Max(MIn, MOut)
+            End With
+            With JctObj(j)
+                .OutputPressureStag = JctResults(j).PStagIn
+                .OutputPressureStatic = JctResults(j).PStaticIn
+                .OutputTemperatureStag = JctResults(j).TStagIn
+                .OutputTemperatureStatic = JctResults(j).TStaticIn
+                .OutputEnthalpyStag = Cp * JctResults(j).TStagIn
+                .OutputRg = FluidRg
+                .FlowJct = JctResults(j).MdotNet
+            End With
+        Next j
+
+        Call DetermineLegStatus(True)
+    End Sub
+
+    ''' <summary>
+    ''' Static state at a pipe end from the stagnation state and the mass flow, for an ideal gas:
+    ''' T0/T = 1 + (gamma-1)/2 M^2, P0/P = (T0/T)^(gamma/(gamma-1)).
+    ''' </summary>
+    Private Sub StaticState(ByVal Mdot As Double, ByVal A As Double, ByVal P0 As Double, ByVal T0 As Double, ByRef P As Double, ByRef T As Double, ByRef Rho As Double, ByRef V As Double, ByRef Mach As Double, ByRef Sonic As Double)
+        Dim i As Integer
+        Dim Ratio As Double
+
+        Mach = 0
+        T = T0
+        P = P0
+        For i = 1 To 30
+            Ratio = 1 + (FluidGamma - 1) / 2 * Mach * Mach
+            T = T0 / Ratio
+            P = P0 / Ratio ^ (FluidGamma / (FluidGamma - 1))
+            Rho = P * 144 / (FluidRg * T)
+            If A > 0 And Rho > 0 Then V = Math.Abs(Mdot) / (Rho * A) Else V = 0
+            Sonic = Math.Sqrt(FluidGamma * FluidRg * T * GC)
+            Dim NewMach As Double = V / Sonic
+            If NewMach > 1 Then NewMach = 1
+            If Math.Abs(NewMach - Mach) < 0.0000001 Then
+                Mach = NewMach
+                Exit For
+            End If
+            Mach = NewMach
+        Next i
+        V = V * Math.Sign(Mdot)
+    End Sub
+
+End Module

@@ -1,0 +1,144 @@
+' The main window behind the launch check, as the tests drive it. Files go to a temp folder.
+Friend Module Viewer
+
+    Friend ReadOnly TempFolder As String = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), "CPView.Tests")).FullName
+
+    ''' <summary>
+    ''' StartForm_Load's steps, an empty INI file in the temp folder, then the main window.
+    ''' </summary>
+    Friend Sub OpenMainWindow()
+        StartTests.StartBehindLaunchCheck()
+        Dialogs.Watch()
+        INI_FileName = TempFile("CPView3.ini")
+        IO.File.WriteAllText(INI_FileName, "")
+        MainForm = New CPViewMain
+        MainForm.Show()
+        Application.DoEvents()
+        ' The fluid names that the Chempak licence would let LoadFluidsIntoList read.
+        If Fluid.NumChempakFluids = 0 Then Fluid.LoadChempakFluidsFromDisk()
+    End Sub
+
+    Friend Sub CloseMainWindow()
+        ModelSavedFlag = True
+        If Not MainForm.IsDisposed Then MainForm.Close()
+        Dialogs.Reset()
+    End Sub
+
+    Friend Function TempFile(ByVal Name As String) As String
+        Dim FilePath As String = IO.Path.Combine(TempFolder, Name)
+        If IO.File.Exists(FilePath) Then IO.File.Delete(FilePath)
+        Return FilePath
+    End Function
+
+    ''' <summary>
+    ''' The rows LoadFluidsIntoList adds once CheckChempakAvailability has granted the database;
+    ''' with the stand-ins the list holds the refusal's placeholder row instead.
+    ''' </summary>
+    Friend Sub FillFluidList(ByVal frm As CreateMixtureForm)
+        With frm.LVW_AvailableFluids
+            .Items.Clear()
+            For I As Integer = 1 To Fluid.NumChempakFluids
+                If String.IsNullOrWhiteSpace(Fluid.ChempakFluids(I).Name) Then Continue For
+                Dim Item As New ListViewItem(Fluid.ChempakFluids(I).Name)
+                Item.Name = Fluid.MixKey(0, 0) & I
+                Item.SubItems.Add(Fluid.ChempakFluids(I).Synonym1)
+                Item.SubItems.Add(Fluid.ChempakFluids(I).Synonym2)
+                Item.SubItems.Add(Fluid.ChempakFluids(I).Formula)
+                Item.SubItems.Add(Fluid.ChempakFluids(I).Struct)
+                .Items.Add(Item)
+            Next
+        End With
+    End Sub
+
+    ''' <summary>
+    ''' Select Fluid from the main window: the Chempak licence refusal is answered, then the fluid
+    ''' is picked in the list and OK pressed.
+    ''' </summary>
+    Friend Sub PickFluid(ByVal Name As String)
+        Dialogs.AnswerMessage(DialogResult.OK)
+        Dialogs.Answer(Of CreateMixtureForm)(
+            Sub(frm)
+                FillFluidList(frm)
+                frm.LVW_AvailableFluids.Items.Cast(Of ListViewItem).First(Function(i) i.Text = Name).Selected = True
+                frm.BTN_OK.PerformClick()
+            End Sub)
+        MainForm.BTN_SelectFluid.PerformClick()
+    End Sub
+
+    ''' <summary>
+    ''' Input values as typed, then CalculateOutput's steps after its two licence checks.
+    ''' </summary>
+    Friend Function Calculate(ByVal Mode As inputmodeEnum, ByVal Prop1 As propertyEnum, ByVal Units1 As String, ByVal Values1 As String(),
+                              ByVal Prop2 As propertyEnum, ByVal Units2 As String, ByVal Values2 As String()) As Boolean
+        Dim CancelOp As Boolean
+        With MainForm
+            .InputMode = Mode
+            .CMB_Property1.AFTListSetSelectedItem(Prop1)
+            LoadInputStateSelections(2, False)
+            .CMB_Property2.AFTListSetSelectedItem(Prop2)
+            LoadStateUnits(.CMB_Property1, .CMB_Property1Units)
+            LoadStateUnits(.CMB_Property2, .CMB_Property2Units)
+            If Units1 IsNot Nothing Then .CMB_Property1Units.AFTListSetSelectedItem(Units1)
+            If Units2 IsNot Nothing Then .CMB_Property2Units.AFTListSetSelectedItem(Units2)
+            SetInputControls()
+            Dim Boxes1 As TextBox() = {.TXT_Property1Value1, .TXT_Property1Value2, .TXT_Property1Inc}
+            Dim Boxes2 As TextBox() = {.TXT_Property2Value1, .TXT_Property2Value2, .TXT_Property2Inc}
+            For I As Integer = 0 To 2
+                Boxes1(I).Text = If(I < Values1.Length, Values1(I), "")
+                Boxes2(I).Text = If(I < Values2.Length, Values2(I), "")
+            Next
+            If Not CheckCalcButtonEnabled() Then Return False
+
+            TransferAliasToFluidObject()
+            SetupGridHeaders(Mode)
+            Select Case Mode
+                Case inputmodeEnum.inputmodeSingle
+                    CalculateOutput_SinglePoint(.FluidType, .Property1Type, .Property1Value1, .Property1Units, .Property2Type, .Property2Value1, .Property2Units, CancelOp)
+                Case inputmodeEnum.inputmodeTwoPoints
+                    CalculateOutput_TwoPoints(.FluidType, .Property1Type, .Property1Value1, .Property1Value2, .Property1Units, .Property2Type, .Property2Value1, .Property2Value2, .Property2Units, CancelOp)
+                Case inputmodeEnum.inputmode2ndRange
+                    CalculateOutput_Range(.FluidType, .Property1Type, .Property1Value1, .Property1Units, .Property2Type, .Property2Value1, .Property2Units, CancelOp)
+            End Select
+            If CancelOp Then
+                ClearOutput()
+                Return False
+            End If
+            LoadOutputGrid(Mode)
+            SizeOutputGrid()
+            SetToolsEnabled(True)
+            SetGraphToolsEnabled(GetPropertyTypeForRange() >= 0)
+        End With
+        Return True
+    End Function
+
+    ''' <summary>The grid's cell for a shown property and a point (1 = first), as text.</summary>
+    Friend Function Result(ByVal Prop As propertyEnum, ByVal Point As Integer) As String
+        Dim Row As Integer = Array.FindIndex(OutputData.ShownParameters, Function(p) p.PropertyIndex = Prop)
+        If OutputData.RowColOrder(If(MainForm.InputMode = inputmodeEnum.inputmodeSingle, 0, 1)) = rowcolEnum.rowcolColData Then
+            Return CStr(MainForm.GRD_Output(Point, Row).Value)
+        End If
+        Return CStr(MainForm.GRD_Output(Row, Point).Value)
+    End Function
+
+    ''' <summary>
+    ''' The pages a print controller would draw from Doc, drawn on a bitmap instead: Mono's preview
+    ''' and printing need an installed printer.
+    ''' </summary>
+    Friend Function RenderPages(ByVal Doc As Drawing.Printing.PrintDocument) As Integer
+        Dim Hidden As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        Dim Kind As Type = GetType(Drawing.Printing.PrintDocument)
+        Dim Pages As Integer
+        Dim PageArgs As Drawing.Printing.PrintPageEventArgs
+        Kind.GetMethod("OnBeginPrint", Hidden).Invoke(Doc, {New Drawing.Printing.PrintEventArgs()})
+        Using Page As New Drawing.Bitmap(850, 1100), Canvas As Drawing.Graphics = Drawing.Graphics.FromImage(Page)
+            Do
+                PageArgs = New Drawing.Printing.PrintPageEventArgs(Canvas, New Drawing.Rectangle(50, 50, 750, 1000),
+                                                                   New Drawing.Rectangle(0, 0, 850, 1100), Doc.DefaultPageSettings)
+                Kind.GetMethod("OnPrintPage", Hidden).Invoke(Doc, {PageArgs})
+                Pages += 1
+            Loop While PageArgs.HasMorePages AndAlso Pages < 20
+        End Using
+        Return Pages
+    End Function
+
+End Module
