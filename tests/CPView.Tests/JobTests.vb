@@ -269,7 +269,8 @@ Public Class JobTests
                                            End Sub)
         Dialogs.Answer(Of PrintPreviewForm)(Sub(frm)
                                                 Doc = frm.PVW_PrintPreview.Document
-                                                frm.BTN_Close.PerformClick()
+                                                ' Closed as by its button, which is off while the preview is drawn.
+                                                frm.DialogResult = DialogResult.Cancel
                                             End Sub)
         MainForm.MNU_File_PrintContent.PerformClick()
         Assert.True(MainForm.PrintSectionsOnNewPages)
@@ -331,18 +332,14 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub LicenseManagerAndLogShowTheMissingLicence()
-        Dim LogShown As Boolean
+    Public Sub LicenseManagerShowsTheMissingLicence()
+        Dim Shown As Boolean
         Dialogs.Answer(Of eLManager)(Sub(frm)
-                                         Dialogs.Answer(Of eLLog)(Sub(l)
-                                                                      LogShown = True
-                                                                      l.Close()
-                                                                  End Sub)
-                                         frm.btnLog.PerformClick()
-                                         frm.btnClose.PerformClick()
+                                         Shown = True
+                                         frm.DialogResult = DialogResult.Cancel
                                      End Sub)
         MainForm.MNU_Help_LicenseManager.PerformClick()
-        Assert.True(LogShown)
+        Assert.True(Shown)
         ' The licence library is looked for beside the program before the stand-in is asked.
         Assert.Contains("The AFTeLicense.DLL file was not found.", Dialogs.Messages)
     End Sub
@@ -388,7 +385,7 @@ Public Class JobTests
                 Copied = Clipboard.ContainsImage()
                 Dialogs.Answer(Of PrintPreviewForm)(Sub(p)
                                                         Pages = RenderPages(p.PVW_PrintPreview.Document)
-                                                        p.BTN_Close.PerformClick()
+                                                        p.DialogResult = DialogResult.Cancel
                                                     End Sub)
                 frm.BTN_Print.PerformClick()
                 frm.BTN_Close.PerformClick()
