@@ -196,6 +196,16 @@ Friend Class AFTDiagram
     End Sub
 
     ''' <summary>
+    ''' True when every selected object may be moved.
+    ''' </summary>
+    Public Function AFTSelectionMovable() As Boolean
+        For Each o As Northwoods.Go.GoObject In Selection
+            If Not o.Movable Then Return False
+        Next
+        Return True
+    End Function
+
+    ''' <summary>
     ''' Builds the handles of the selected pipes again, after their points changed.
     ''' </summary>
     Public Sub RENVEVIAReSelectPipes()

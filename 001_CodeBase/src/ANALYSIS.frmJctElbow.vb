@@ -603,7 +603,7 @@ Partial Friend Class ElbowForm
             For i = 1 To GlobalMod.JctObj(Me.CurrentJctIndex).NumDesignAlerts
                 ' An alert the junction uses but the refilled list no longer holds gives an index
                 ' below 0 and is skipped.
-                index = Find_ListBox_ItemData_ListIndex(Me.LST_DesignAlerts, GlobalMod.JctObj(Me.CurrentJctIndex).GetExternalDesignAlertIndex(i))
+                index = Find_ListBox_ItemData_ListIndex(Me.LST_DesignAlerts, GlobalMod.JctObj(Me.CurrentJctIndex).DesignAlertSetID(i))
                 If index >= 0 Then Me.LST_DesignAlerts.SetItemChecked(index, True)
             Next i
         End If

@@ -5,8 +5,6 @@ Imports VB = Microsoft.VisualBasic
 Partial Friend Class AddLossPipeForm
     Inherits System.Windows.Forms.Form
 
-    Public Property Cancelled As Boolean
-
     ''' <summary>
     ''' Rebuilds the visible rows of one category grid from that tab's source check boxes and
     ''' Favourites box.

@@ -68,7 +68,7 @@ Friend Class AnnotationForm
       For RelativeIndex As Integer = 1 To mvarEditAnnotList.NumElements
         ElemIndex = CInt(mvarEditAnnotList.Item(RelativeIndex))
         If ElemIndex > 0 Then
-          AnnotationMgr.Item(ElemIndex).CopyDataFromGrid(TempAnnotation, CopyAnnotForm.GRD_SpecificPipeChanges)
+          AnnotationMgr.Annotation(ElemIndex).CopyDataFromGrid(TempAnnotation, CopyAnnotForm.GRD_SpecificPipeChanges)
         End If
       Next RelativeIndex
     End If
@@ -557,7 +557,7 @@ Friend Class AnnotationForm
         TempAnnotObj = AnnotationMgr.CreateNew(GoAnnot)
         ObjIndex = AnnotationMgr.NumAnnotations
       Else
-        TempAnnotObj = AnnotationMgr.Item(ObjIndex)
+        TempAnnotObj = AnnotationMgr.Annotation(ObjIndex)
       End If
 
       TransferAnnotationData(TempAnnotObj)
@@ -602,7 +602,7 @@ Friend Class AnnotationForm
       ' annotation.
       ObjIndex = AnnotationMgr.GetAnnotationIndex(TempAnnotObj.GoAnnotation)
       CheckSmallAnnotations(ObjIndex)
-      With AnnotationMgr.Item(ObjIndex)
+      With AnnotationMgr.Annotation(ObjIndex)
           ' An annotation that already has a draw object in this form, is owned by it, and is not
           ' in the current scenario is removed through SwitchAndDeleteAnnotation.
           If .ImageIndex(ParentFormType) > 0 Then
@@ -623,33 +623,33 @@ Friend Class AnnotationForm
 
       ' OwnerForm 1 is the workspace and 2 is the visual report. The object is removed from the
       ' preview document before being added to its owner diagram.
-      Select Case AnnotationMgr.Item(ObjIndex).OwnerForm
+      Select Case AnnotationMgr.Annotation(ObjIndex).OwnerForm
       Case 1 ' Workspace
         'If we are in visual report then stay else remove
-        If FORMVisual.DiagramVR.Document.Contains(AnnotationMgr.Item(ObjIndex).GoAnnotation) Then
+        If FORMVisual.DiagramVR.Document.Contains(AnnotationMgr.Annotation(ObjIndex).GoAnnotation) Then
         Else
-          If DiagramAn.Document.Contains(AnnotationMgr.Item(ObjIndex).GoAnnotation) Then
-            DiagramAn.Document.Remove(AnnotationMgr.Item(ObjIndex).GoAnnotation)
+          If DiagramAn.Document.Contains(AnnotationMgr.Annotation(ObjIndex).GoAnnotation) Then
+            DiagramAn.Document.Remove(AnnotationMgr.Annotation(ObjIndex).GoAnnotation)
           End If
-          If DiagramAn.Document.Contains(AnnotationMgr.Item(ObjIndex).GoAnnotation.Line) Then
-            DiagramAn.Document.Remove(AnnotationMgr.Item(ObjIndex).GoAnnotation.Line)
+          If DiagramAn.Document.Contains(AnnotationMgr.Annotation(ObjIndex).GoAnnotation.Line) Then
+            DiagramAn.Document.Remove(AnnotationMgr.Annotation(ObjIndex).GoAnnotation.Line)
           End If
-          FORMWorkspace.DiagramWS.Document.Add(AnnotationMgr.Item(ObjIndex).GoAnnotation.Line)
-          FORMWorkspace.DiagramWS.Document.Add(AnnotationMgr.Item(ObjIndex).GoAnnotation)
+          FORMWorkspace.DiagramWS.Document.Add(AnnotationMgr.Annotation(ObjIndex).GoAnnotation.Line)
+          FORMWorkspace.DiagramWS.Document.Add(AnnotationMgr.Annotation(ObjIndex).GoAnnotation)
         End If
       Case 2 ' Visual Report
         'If we are in workspace then stay else remove
-        If FORMVisual.DiagramVR.Document.Contains(AnnotationMgr.Item(ObjIndex).GoAnnotation) Then
+        If FORMVisual.DiagramVR.Document.Contains(AnnotationMgr.Annotation(ObjIndex).GoAnnotation) Then
         Else
-          If DiagramAn.Document.Contains(AnnotationMgr.Item(ObjIndex).GoAnnotation) Then
-            DiagramAn.Document.Remove(AnnotationMgr.Item(ObjIndex).GoAnnotation)
+          If DiagramAn.Document.Contains(AnnotationMgr.Annotation(ObjIndex).GoAnnotation) Then
+            DiagramAn.Document.Remove(AnnotationMgr.Annotation(ObjIndex).GoAnnotation)
           End If
-          If DiagramAn.Document.Contains(AnnotationMgr.Item(ObjIndex).GoAnnotation.Line) Then
-            DiagramAn.Document.Remove(AnnotationMgr.Item(ObjIndex).GoAnnotation.Line)
+          If DiagramAn.Document.Contains(AnnotationMgr.Annotation(ObjIndex).GoAnnotation.Line) Then
+            DiagramAn.Document.Remove(AnnotationMgr.Annotation(ObjIndex).GoAnnotation.Line)
           End If
 
-          FORMVisual.DiagramVR.Document.Add(AnnotationMgr.Item(ObjIndex).GoAnnotation.Line)
-          FORMVisual.DiagramVR.Document.Add(AnnotationMgr.Item(ObjIndex).GoAnnotation)
+          FORMVisual.DiagramVR.Document.Add(AnnotationMgr.Annotation(ObjIndex).GoAnnotation.Line)
+          FORMVisual.DiagramVR.Document.Add(AnnotationMgr.Annotation(ObjIndex).GoAnnotation)
         End If
       End Select
 
@@ -718,7 +718,7 @@ Friend Class AnnotationForm
     If ObjIndex = 0 Then
       TempAnnotObj = New CAnnotation(Annot)
     Else
-      TempAnnotObj = AnnotationMgr.Item(ObjIndex)
+      TempAnnotObj = AnnotationMgr.Annotation(ObjIndex)
     End If
     LoadObjData(TempAnnotObj)
     If ObjIndex = 0 Then

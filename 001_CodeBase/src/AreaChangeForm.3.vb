@@ -380,10 +380,10 @@ Partial Friend Class AreaChangeForm
 
 
             ' ReDim with the count gives count+1 slots. Slot 0 stays unused so IDs sit at 1..N
-            ' like DesignAlertID; with no alerts a single empty slot is made.
+            ' like DesignAlertSetID; with no alerts a single empty slot is made.
             ReDim SaveDAIDs(NumSaveDAIDs)
             For J = 1 To .NumDesignAlerts
-                SaveDAIDs(J) = .DesignAlertID(J)
+                SaveDAIDs(J) = .DesignAlertSetID(J)
             Next J
 
             DesignAlertMgr.FillDesignAlertCheckedList(LST_DesignAlerts, 1, False)
@@ -392,7 +392,7 @@ Partial Friend Class AreaChangeForm
                 ' Only alerts of version 2 or later are ticked, and IDs absent from the list are
                 ' skipped.
                 If .DesignAlertVersion(J) >= 2 Then
-                    Row = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, .DesignAlertID(J))
+                    Row = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, .DesignAlertSetID(J))
                     If Row >= 0 Then LST_DesignAlerts.SetItemChecked(Row, True)
                 End If
             Next J

@@ -360,7 +360,7 @@ Partial Class BranchForm
             NumSaveDAIDs = .NumDesignAlerts
             ReDim SaveDAIDs(NumSaveDAIDs)
             For I = 1 To .NumDesignAlerts
-                SaveDAIDs(I) = .DesignAlertID(I)
+                SaveDAIDs(I) = .DesignAlertSetID(I)
             Next
             DesignAlertMgr.FillDesignAlertCheckedList(LST_DesignAlerts, 1, False)
             For I = 1 To .NumDesignAlerts
@@ -369,7 +369,7 @@ Partial Class BranchForm
                 If .DesignAlertVersion(I) >= 2 Then
                     ' ThisTransient is reused here as a list index. A value of -1 means the alert
                     ' is not in the list.
-                    ThisTransient = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, .DesignAlertID(I))
+                    ThisTransient = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, .DesignAlertSetID(I))
                     If ThisTransient >= 0 Then LST_DesignAlerts.SetItemChecked(ThisTransient, True)
                 End If
             Next

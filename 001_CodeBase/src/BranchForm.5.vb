@@ -88,10 +88,10 @@ Partial Friend Class BranchForm
         'show those that are designated with alerts for the object
         If CurrentJctIndex > 0 Then
             With JctObj(CurrentJctIndex)
-                ' DesignAlert is read from 1 to NumDesignAlerts. When the count is zero, nothing
+                ' DesignAlertSetID is read from 1 to NumDesignAlerts. When the count is zero, nothing
                 ' is checked.
                 For t_Row = 1 To .NumDesignAlerts
-                    t_Index = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, .DesignAlert(t_Row))
+                    t_Index = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, .DesignAlertSetID(t_Row))
                     ' Alerts not found in the list are skipped. SetItemChecked raises ItemCheck,
                     ' so each alert checked here is also written back through
                     ' UpdateDesignAlertUsage.

@@ -713,4 +713,34 @@ Partial Module COMPDATA
         Dim ShowJctConnectors As Boolean
     End Structure
 
+    ''' <summary>
+    ''' Group numbers run from 0 to 22 without gaps.
+    ''' </summary>
+    Friend Enum OutputParamGroupEnum
+        paramGroupPipe = 0
+        paramGroupPipeTransient = 1
+        paramGroupPipeHT = 2 'replaced paramGroupPipeTemperature
+        paramGroupSlurry = 3
+        paramGroupSlurryTransient = 4
+        paramGroupPipeSizing = 5
+        paramGroupJct = 6
+        paramGroupJctTransient = 7
+        paramGroupPmpSmry = 8
+        paramGroupPmpTransient = 9
+        paramGroupHexSmry = 10
+        paramGroupHexTransient = 11
+        paramGroupValveSmry = 12
+        paramGroupValveTransient = 13
+        paramGroupTankSmry = 14
+        paramGroupTankTransient = 15
+        paramGroupPipeDR = 16
+        paramGroupJctDR = 17
+        paramGroupPmpDR = 18
+        paramGroupVlvDR = 19
+        'Adding group for forces.
+        paramGroupForces = 20
+        paramGroupPipeSpecial = 21
+        paramGroupJctSpecial = 22
+    End Enum
+
 End Module

@@ -86,7 +86,7 @@ Partial Public Class CheckValveForceBalance_Form
         If TXT_LengthToCG.Text.Length > 0 Then
             ' Empty text boxes are never checked, so a blank field does not block closing. Checks
             ' run in this order and stop at the first failure.
-            CommonControls.CheckParameterMagnitude(TXT_LengthToCG, LBL_LengthToCG.Text.Replace(":", ""), 0, GlobalDeclarations.magnitudeValueTypeEnum.GreaterThan, 0, GlobalDeclarations.magnitudeValueTypeEnum.None, ErrorFound, False)
+            CommonControls.CheckParameterMagnitude(TXT_LengthToCG, LBL_LengthToCG.Text.Replace(":", ""), 0, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeGreaterThan, 0, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeNoMaximum, ErrorFound, False)
             If ErrorFound = True Then
                 TXT_LengthToCG.Select()
                 Exit Function
@@ -94,7 +94,7 @@ Partial Public Class CheckValveForceBalance_Form
         End If
 
         If TXT_DiskArea.Text.Length > 0 Then
-            CommonControls.CheckParameterMagnitude(TXT_DiskArea, LBL_DiskArea.Text.Replace(":", ""), 0, GlobalDeclarations.magnitudeValueTypeEnum.GreaterThan, 0, GlobalDeclarations.magnitudeValueTypeEnum.None, ErrorFound, False)
+            CommonControls.CheckParameterMagnitude(TXT_DiskArea, LBL_DiskArea.Text.Replace(":", ""), 0, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeGreaterThan, 0, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeNoMaximum, ErrorFound, False)
             If ErrorFound = True Then
                 TXT_DiskArea.Select()
                 Exit Function
@@ -102,7 +102,7 @@ Partial Public Class CheckValveForceBalance_Form
         End If
 
         If TXT_DiskWeight.Text.Length > 0 Then
-            CommonControls.CheckParameterMagnitude(TXT_DiskWeight, LBL_DiskWeight.Text.Replace(":", ""), 0, GlobalDeclarations.magnitudeValueTypeEnum.GreaterThan, 0, GlobalDeclarations.magnitudeValueTypeEnum.None, ErrorFound, False)
+            CommonControls.CheckParameterMagnitude(TXT_DiskWeight, LBL_DiskWeight.Text.Replace(":", ""), 0, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeGreaterThan, 0, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeNoMaximum, ErrorFound, False)
             If ErrorFound = True Then
                 TXT_DiskWeight.Select()
                 Exit Function
@@ -110,7 +110,7 @@ Partial Public Class CheckValveForceBalance_Form
         End If
 
         If OPT_SwingCheck.Checked = True AndAlso TXT_DiskInertia.Text.Length > 0 Then
-            CommonControls.CheckParameterMagnitude(TXT_DiskInertia, LBL_DiskInertia.Text.Replace(":", ""), 0, GlobalDeclarations.magnitudeValueTypeEnum.GreaterThan, 0, GlobalDeclarations.magnitudeValueTypeEnum.None, ErrorFound, False)
+            CommonControls.CheckParameterMagnitude(TXT_DiskInertia, LBL_DiskInertia.Text.Replace(":", ""), 0, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeGreaterThan, 0, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeNoMaximum, ErrorFound, False)
             If ErrorFound = True Then
                 TXT_DiskInertia.Select()
                 Exit Function
@@ -122,7 +122,7 @@ Partial Public Class CheckValveForceBalance_Form
         If OPT_SwingCheck.Checked = True Then
             If OPT_FluidMass_User.Checked = True AndAlso
                 TXT_FluidMass_User.Text.Length > 0 Then
-                CommonControls.CheckParameterMagnitude(TXT_FluidMass_User, "User Specified Mass of Displaced Fluid", 0, GlobalDeclarations.magnitudeValueTypeEnum.GreaterThan, 0, GlobalDeclarations.magnitudeValueTypeEnum.None, ErrorFound, False)
+                CommonControls.CheckParameterMagnitude(TXT_FluidMass_User, "User Specified Mass of Displaced Fluid", 0, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeGreaterThan, 0, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeNoMaximum, ErrorFound, False)
                 If ErrorFound = True Then
                     TXT_FluidMass_User.Select()
                     Exit Function
@@ -130,7 +130,7 @@ Partial Public Class CheckValveForceBalance_Form
             End If
 
             If TXT_FullyOpenAngle.Text.Length > 0 Then
-                CommonControls.CheckParameterMagnitude(TXT_FullyOpenAngle, LBL_FullyOpenAngle.Text.Replace(":", ""), 0, GlobalDeclarations.magnitudeValueTypeEnum.GreaterThanEqual, 90, GlobalDeclarations.magnitudeValueTypeEnum.GreaterThanEqual, ErrorFound, False)
+                CommonControls.CheckParameterMagnitude(TXT_FullyOpenAngle, LBL_FullyOpenAngle.Text.Replace(":", ""), 0, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 90, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, ErrorFound, False)
                 If ErrorFound = True Then
                     TXT_FullyOpenAngle.Select()
                     Exit Function
@@ -138,7 +138,7 @@ Partial Public Class CheckValveForceBalance_Form
             End If
 
             If TXT_FullyClosedAngle.Text.Length > 0 Then
-                CommonControls.CheckParameterMagnitude(TXT_FullyClosedAngle, LBL_FullyClosedAngle.Text.Replace(":", ""), 0, GlobalDeclarations.magnitudeValueTypeEnum.GreaterThanEqual, 90, GlobalDeclarations.magnitudeValueTypeEnum.GreaterThanEqual, ErrorFound, False)
+                CommonControls.CheckParameterMagnitude(TXT_FullyClosedAngle, LBL_FullyClosedAngle.Text.Replace(":", ""), 0, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 90, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, ErrorFound, False)
                 If ErrorFound = True Then
                     TXT_FullyClosedAngle.Select()
                     Exit Function
@@ -299,7 +299,7 @@ Partial Public Class CheckValveForceBalance_Form
             ' any translating plug. The spring constant must be above zero, while the closed
             ' torque may be zero.
             If TXT_SpringConstant.Text.Length > 0 Then
-                CommonControls.CheckParameterMagnitude(TXT_SpringConstant, LBL_SpringConstant.Text.Replace(":", ""), 0, GlobalDeclarations.magnitudeValueTypeEnum.GreaterThan, 0, GlobalDeclarations.magnitudeValueTypeEnum.None, ErrorFound, False)
+                CommonControls.CheckParameterMagnitude(TXT_SpringConstant, LBL_SpringConstant.Text.Replace(":", ""), 0, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeGreaterThan, 0, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeNoMaximum, ErrorFound, False)
                 If ErrorFound = True Then
                     TXT_SpringConstant.Select()
                     Exit Function
@@ -309,7 +309,7 @@ Partial Public Class CheckValveForceBalance_Form
             If TXT_ValveClosedTorque.Text.Length > 0 Then
                 ' Replacing the line break keeps a two-line label readable in the one-line
                 ' message.
-                CommonControls.CheckParameterMagnitude(TXT_ValveClosedTorque, LBL_ValveClosedTorque.Text.Replace(":", "").Replace(vbNewLine, " "), 0, GlobalDeclarations.magnitudeValueTypeEnum.GreaterThanEqual, 0, GlobalDeclarations.magnitudeValueTypeEnum.None, ErrorFound, False)
+                CommonControls.CheckParameterMagnitude(TXT_ValveClosedTorque, LBL_ValveClosedTorque.Text.Replace(":", "").Replace(vbNewLine, " "), 0, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeNoMaximum, ErrorFound, False)
                 If ErrorFound = True Then
                     TXT_ValveClosedTorque.Select()
                     Exit Function
@@ -321,7 +321,7 @@ Partial Public Class CheckValveForceBalance_Form
         ' option is chosen.
         If GRP_ValveOrientation.AFTChecked = True AndAlso
             OPT_ValveOrientation_SpecifyAngle.Checked = True AndAlso CMB_ValveOrientationAngle.Text.Length > 0 Then
-            CommonControls.CheckParameterMagnitude(CMB_ValveOrientationAngle, "User Specified Orientation Angle", 0, GlobalDeclarations.magnitudeValueTypeEnum.GreaterThanEqual, 90, GlobalDeclarations.magnitudeValueTypeEnum.GreaterThanEqual, ErrorFound, False)
+            CommonControls.CheckParameterMagnitude(CMB_ValveOrientationAngle, "User Specified Orientation Angle", 0, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 90, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, ErrorFound, False)
             If ErrorFound = True Then
                 CMB_ValveOrientationAngle.Select()
                 Exit Function
@@ -334,7 +334,7 @@ Partial Public Class CheckValveForceBalance_Form
             ' These counterweight checks depend only on CHK_SwingEnableCounterweight, not on
             ' OPT_SwingCheck.
             If TXT_Counterweight_CG.Text.Length > 0 Then
-                CommonControls.CheckParameterMagnitude(TXT_Counterweight_CG, LBL_Counterweight_CG.Text.Replace(":", "").Replace(vbNewLine, " "), 0, GlobalDeclarations.magnitudeValueTypeEnum.GreaterThan, 0, GlobalDeclarations.magnitudeValueTypeEnum.None, ErrorFound, False)
+                CommonControls.CheckParameterMagnitude(TXT_Counterweight_CG, LBL_Counterweight_CG.Text.Replace(":", "").Replace(vbNewLine, " "), 0, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeGreaterThan, 0, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeNoMaximum, ErrorFound, False)
                 If ErrorFound = True Then
                     TXT_Counterweight_CG.Select()
                     Exit Function
@@ -342,7 +342,7 @@ Partial Public Class CheckValveForceBalance_Form
             End If
 
             If TXT_Counterweight_LeverWeight.Text.Length > 0 Then
-                CommonControls.CheckParameterMagnitude(TXT_Counterweight_LeverWeight, LBL_Counterweight_LeverWeight.Text.Replace(":", "").Replace(vbNewLine, " "), 0, GlobalDeclarations.magnitudeValueTypeEnum.GreaterThan, 0, GlobalDeclarations.magnitudeValueTypeEnum.None, ErrorFound, False)
+                CommonControls.CheckParameterMagnitude(TXT_Counterweight_LeverWeight, LBL_Counterweight_LeverWeight.Text.Replace(":", "").Replace(vbNewLine, " "), 0, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeGreaterThan, 0, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeNoMaximum, ErrorFound, False)
                 If ErrorFound = True Then
                     TXT_Counterweight_LeverWeight.Select()
                     Exit Function
@@ -350,7 +350,7 @@ Partial Public Class CheckValveForceBalance_Form
             End If
 
             If TXT_Counterweight_LeverInertia.Text.Length > 0 Then
-                CommonControls.CheckParameterMagnitude(TXT_Counterweight_LeverInertia, LBL_Counterweight_LeverInertia.Text.Replace(":", "").Replace(vbNewLine, " "), 0, GlobalDeclarations.magnitudeValueTypeEnum.GreaterThan, 0, GlobalDeclarations.magnitudeValueTypeEnum.None, ErrorFound, False)
+                CommonControls.CheckParameterMagnitude(TXT_Counterweight_LeverInertia, LBL_Counterweight_LeverInertia.Text.Replace(":", "").Replace(vbNewLine, " "), 0, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeGreaterThan, 0, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeNoMaximum, ErrorFound, False)
                 If ErrorFound = True Then
                     TXT_Counterweight_LeverInertia.Select()
                     Exit Function
@@ -359,7 +359,7 @@ Partial Public Class CheckValveForceBalance_Form
 
             If TXT_Counterweight_LeverAngle.Text.Length > 0 Then
                 ' The lever angle uses a lower bound of -180 rather than 0.
-                CommonControls.CheckParameterMagnitude(TXT_Counterweight_LeverAngle, LBL_Counterweight_LeverAngle.Text.Replace(":", "").Replace(vbNewLine, " "), -180, GlobalDeclarations.magnitudeValueTypeEnum.GreaterThanEqual, 180, GlobalDeclarations.magnitudeValueTypeEnum.GreaterThanEqual, ErrorFound, False)
+                CommonControls.CheckParameterMagnitude(TXT_Counterweight_LeverAngle, LBL_Counterweight_LeverAngle.Text.Replace(":", "").Replace(vbNewLine, " "), -180, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 180, GlobalDeclarations.magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, ErrorFound, False)
                 If ErrorFound = True Then
                     TXT_Counterweight_LeverAngle.Select()
                     Exit Function

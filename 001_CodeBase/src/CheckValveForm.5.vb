@@ -7,8 +7,6 @@ Partial Friend Class CheckValveForm
     Implements iSpecWinCurveData
     Implements iSpecWinOptimization
 
-    Public Property FormUsage As specwinUsageEnum
-
     ''' <summary>
     ''' Validates every enabled input before the form closes. Returns -1 when all checks pass and 0
     ''' when any check sets ErrFlag or the raw data check keeps the form open. In EXE_Mode, runtime
@@ -43,13 +41,13 @@ Partial Friend Class CheckValveForm
         End If
 
         'Check for valid restricted area data.
-        Call CheckParameterMagnitude(TXT_RestrictedArea, "Restricted Flow Area", 0.0, magnitudeGT, 0.0, magnitudeAllowed, ErrFlag, False)
+        Call CheckParameterMagnitude(TXT_RestrictedArea, "Restricted Flow Area", 0.0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0.0, magnitudeValueTypeEnum.magnitudeNoMaximum, ErrFlag, False)
 
         ' Delta reopen pressure is checked only when XTS is enabled and the field is active. Zero
         ' is accepted.
         If XTSEnabled Then
             If TXT_DeltaPressure.Enabled Then
-                Call CheckParameterMagnitude(TXT_DeltaPressure, "Delta Reopen Pressure", 0.0, magnitudeGTEQ, 0.0, magnitudeAllowed, ErrFlag, False)
+                Call CheckParameterMagnitude(TXT_DeltaPressure, "Delta Reopen Pressure", 0.0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0.0, magnitudeValueTypeEnum.magnitudeNoMaximum, ErrFlag, False)
             End If
         End If
 
@@ -57,36 +55,36 @@ Partial Friend Class CheckValveForm
         If TXT_Loss.Enabled Then
             ' The selected option index picks the model: 1 is K, 0 is Cv, 7 is Kv. K accepts zero
             ' loss, while Cv and Kv must be above zero. For xt, FL and FD the upper bound 1.0 is
-            ' passed with magnitudeGTEQ, whereas Cv, Kv and the inner diameter pass
-            ' magnitudeAllowed there.
+            ' passed with magnitudeGreaterThanOrEqualTo, whereas Cv, Kv and the inner diameter
+            ' pass magnitudeNoMaximum there.
             Select Case GetOption(FRM_LossModel, -1)
 
                 Case 1 'K
-                    Call CheckParameterMagnitude(TXT_Loss, "Loss Factor", 0.0, magnitudeGTEQ, 0.0, magnitudeAllowed, ErrFlag, False)
+                    Call CheckParameterMagnitude(TXT_Loss, "Loss Factor", 0.0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0.0, magnitudeValueTypeEnum.magnitudeNoMaximum, ErrFlag, False)
 
                 Case 0 'Cv
-                    Call CheckParameterMagnitude(TXT_Loss, "Valve Cv", 0.0, magnitudeGT, 1.0, magnitudeAllowed, ErrFlag, False)
-                    Call CheckParameterMagnitude(TXT_xt, "Valve xt", 0.0, magnitudeGT, 1.0, magnitudeGTEQ, ErrFlag, False)
-                    Call CheckParameterMagnitude(TXT_FL, "FL", 0.0, magnitudeGT, 1.0, magnitudeGTEQ, ErrFlag, False)
-                    Call CheckParameterMagnitude(TXT_FD, "FD", 0.0, magnitudeGT, 1.0, magnitudeGTEQ, ErrFlag, False)
-                    Call CheckParameterMagnitude(TXT_ID, "Valve Inner Diameter", 0.0, magnitudeGT, 1.0, magnitudeAllowed, ErrFlag, False)
+                    Call CheckParameterMagnitude(TXT_Loss, "Valve Cv", 0.0, magnitudeValueTypeEnum.magnitudeGreaterThan, 1.0, magnitudeValueTypeEnum.magnitudeNoMaximum, ErrFlag, False)
+                    Call CheckParameterMagnitude(TXT_xt, "Valve xt", 0.0, magnitudeValueTypeEnum.magnitudeGreaterThan, 1.0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, ErrFlag, False)
+                    Call CheckParameterMagnitude(TXT_FL, "FL", 0.0, magnitudeValueTypeEnum.magnitudeGreaterThan, 1.0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, ErrFlag, False)
+                    Call CheckParameterMagnitude(TXT_FD, "FD", 0.0, magnitudeValueTypeEnum.magnitudeGreaterThan, 1.0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, ErrFlag, False)
+                    Call CheckParameterMagnitude(TXT_ID, "Valve Inner Diameter", 0.0, magnitudeValueTypeEnum.magnitudeGreaterThan, 1.0, magnitudeValueTypeEnum.magnitudeNoMaximum, ErrFlag, False)
 
                 Case 7 'Kv
-                    Call CheckParameterMagnitude(TXT_Loss, "Valve Kv", 0.0, magnitudeGT, 1.0, magnitudeAllowed, ErrFlag, False)
-                    Call CheckParameterMagnitude(TXT_xt, "Valve xt", 0.0, magnitudeGT, 1.0, magnitudeGTEQ, ErrFlag, False)
-                    Call CheckParameterMagnitude(TXT_FL, "FL", 0.0, magnitudeGT, 1.0, magnitudeGTEQ, ErrFlag, False)
-                    Call CheckParameterMagnitude(TXT_FD, "FD", 0.0, magnitudeGT, 1.0, magnitudeGTEQ, ErrFlag, False)
-                    Call CheckParameterMagnitude(TXT_ID, "Valve Inner Diameter", 0.0, magnitudeGT, 1.0, magnitudeAllowed, ErrFlag, False)
+                    Call CheckParameterMagnitude(TXT_Loss, "Valve Kv", 0.0, magnitudeValueTypeEnum.magnitudeGreaterThan, 1.0, magnitudeValueTypeEnum.magnitudeNoMaximum, ErrFlag, False)
+                    Call CheckParameterMagnitude(TXT_xt, "Valve xt", 0.0, magnitudeValueTypeEnum.magnitudeGreaterThan, 1.0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, ErrFlag, False)
+                    Call CheckParameterMagnitude(TXT_FL, "FL", 0.0, magnitudeValueTypeEnum.magnitudeGreaterThan, 1.0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, ErrFlag, False)
+                    Call CheckParameterMagnitude(TXT_FD, "FD", 0.0, magnitudeValueTypeEnum.magnitudeGreaterThan, 1.0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, ErrFlag, False)
+                    Call CheckParameterMagnitude(TXT_ID, "Valve Inner Diameter", 0.0, magnitudeValueTypeEnum.magnitudeGreaterThan, 1.0, magnitudeValueTypeEnum.magnitudeNoMaximum, ErrFlag, False)
             End Select
         End If 'If .TXT_Loss.Enabled Then '(True if comp loss model is 0, 1 or 7)
 
-        Call CheckParameterMagnitude(TXT_DesignFactorJct, "Design Factor", 0.0, magnitudeGT, 0.0, magnitudeAllowed, ErrFlag, False)
+        Call CheckParameterMagnitude(TXT_DesignFactorJct, "Design Factor", 0.0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0.0, magnitudeValueTypeEnum.magnitudeNoMaximum, ErrFlag, False)
 
         Call CheckSpecWinPressure(TXT_InitialPressure, CMB_InitialPressureUnits, "Initial Pressure", ErrFlag, OPT_InitialPressure_Pressure.Checked)
         Call CheckSpecWinTemperature(TXT_InitialTemperature, CMB_InitialTemperatureUnits, ErrFlag)
 
         If TXT_UserBaseArea.Enabled Then
-            Call CheckParameterMagnitude(TXT_UserBaseArea, "Base Area/Diameter", 0.0, magnitudeGT, 0.0, magnitudeAllowed, ErrFlag, False)
+            Call CheckParameterMagnitude(TXT_UserBaseArea, "Base Area/Diameter", 0.0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0.0, magnitudeValueTypeEnum.magnitudeNoMaximum, ErrFlag, False)
         End If
 
         ' Cleared before CheckRawData so a result from an earlier close attempt is not reused.
@@ -212,7 +210,7 @@ SkipRow:
             If OPT_ValveOrientation_SpecifyAngle.Checked Then
                 ' The orientation angle must lie in the range -90 to 90 inclusive.
                 CheckParameterMagnitude(CMB_ValveOrientationAngle, "Valve Orientation Angle",
-                                        -90, magnitudeGTEQ, 90, magnitudeGTEQ, ErrFlag, False)
+                                        -90, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 90, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, ErrFlag, False)
             End If
         End If 'If OPT_Inertia_SwingCheck.Checked Then
 

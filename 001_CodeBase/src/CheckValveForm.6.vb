@@ -268,19 +268,19 @@ Partial Friend Class CheckValveForm
 
 		'save off design alert ids for cancel button
 		With FormJctObj
-			NumSaveDAIDs = .NumDesignAlerts()
+			NumSaveDAIDs = .NumDesignAlerts
 			' The array is sized to hold NumSaveDAIDs + 1 entries, and only indices 1 through
 			' NumSaveDAIDs are filled. The copy is kept so that Cancel can restore the junction's
 			' alert IDs.
 			ReDim SaveDAIDs(NumSaveDAIDs)
-			For I = 1 To .NumDesignAlerts()
-				SaveDAIDs(I) = .DesignAlerts(I)
+			For I = 1 To .NumDesignAlerts
+				SaveDAIDs(I) = .DesignAlertSetID(I)
 			Next I
 			DesignAlertMgr.FillDesignAlertCheckedList(LST_DesignAlerts, 23, True)
-			For I = 1 To .NumDesignAlerts()
+			For I = 1 To .NumDesignAlerts
 				' Only alerts of version 2 or higher are ticked in the list.
 				If .DesignAlertVersion(I) >= 2 Then
-					myIndex = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, .DesignAlerts(I))
+					myIndex = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, .DesignAlertSetID(I))
 					If myIndex >= 0 Then LST_DesignAlerts.SetItemChecked(myIndex, True)
 				End If
 			Next I

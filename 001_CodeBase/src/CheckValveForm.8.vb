@@ -36,9 +36,9 @@ Partial Friend Class CheckValveForm
                     ' Columns 1 and 2 must be above zero. A blank entry skips every check and is
                     ' accepted.
                     Case 1
-                        CommonControls.CheckParameterMagnitude(TXT_Check, "Diameter", 0.0, Above, 0, magnitudeValueTypeEnum.gt, bError)
+                        CommonControls.CheckParameterMagnitude(TXT_Check, "Diameter", 0.0, Above, 0, magnitudeValueTypeEnum.magnitudeGreaterThan, bError)
                     Case 2
-                        CommonControls.CheckParameterMagnitude(TXT_Check, "Multiplier", 0.0, Above, 0, magnitudeValueTypeEnum.gt, bError)
+                        CommonControls.CheckParameterMagnitude(TXT_Check, "Multiplier", 0.0, Above, 0, magnitudeValueTypeEnum.magnitudeGreaterThan, bError)
                     Case 3
                         ' Column 3 is range-checked only for loss-model options 0, 1 and 7, using
                         ' the header text in row 0 as its name. Under any other option, any number
@@ -46,7 +46,7 @@ Partial Friend Class CheckValveForm
                         Select Case CommonControls.GetOption(FRM_LossModel, -1)
                             Case 0, 1, 7
                                 CommonControls.CheckParameterMagnitude(TXT_Check, .TextMatrix(0, 3), 0.0, _
-                                                         Above, 0, magnitudeValueTypeEnum.gt, bError)
+                                                         Above, 0, magnitudeValueTypeEnum.magnitudeGreaterThan, bError)
                         End Select
                 End Select
 
@@ -363,7 +363,7 @@ get_out:
         DesignAlertMgr.FillDesignAlertCheckedList(Me.LST_DesignAlerts, 23, True)
         If CurrentJctIndex > 0 Then
             For i = 1 To JctObj(CurrentJctIndex).NumDesignAlerts
-                mPos = CommonControls.Find_ListBox_ItemData_ListIndex(Me.LST_DesignAlerts, JctObj(CurrentJctIndex).DesignAlerts(i))
+                mPos = CommonControls.Find_ListBox_ItemData_ListIndex(Me.LST_DesignAlerts, JctObj(CurrentJctIndex).DesignAlertSetID(i))
                 If mPos >= 0 Then
                     ' SetItemChecked raises ItemCheck, so each alert re-checked here also passes
                     ' through LST_DesignAlerts_ItemCheck and writes its usage back to the

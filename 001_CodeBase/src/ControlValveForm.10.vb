@@ -270,13 +270,13 @@ Partial Friend Class ControlValveForm
                 ' only the numeric check.
                 Select Case eventArgs.Col
                     Case 1
-                        Call CheckParameterMagnitude(TXT_Check, "Open Percentage", 0, magnitudeValueTypeEnum.magnValueNoLess, 100, magnitudeValueTypeEnum.magnValueNoMore, ErrSignal, False)
+                        Call CheckParameterMagnitude(TXT_Check, "Open Percentage", 0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 100, magnitudeValueTypeEnum.magnitudeEqualOrLessThan, ErrSignal, False)
                     Case 2
-                        Call CheckParameterMagnitude(TXT_Check, "Cv", 0, magnitudeValueTypeEnum.magnValueNoLess, 0, magnitudeValueTypeEnum.magnValueAnyValue, ErrSignal, False)
+                        Call CheckParameterMagnitude(TXT_Check, "Cv", 0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, ErrSignal, False)
                     Case 3
-                        Call CheckParameterMagnitude(TXT_Check, "Flow Area", 0, magnitudeValueTypeEnum.magnValueNoLess, 0, magnitudeValueTypeEnum.magnValueAnyValue, ErrSignal, False)
+                        Call CheckParameterMagnitude(TXT_Check, "Flow Area", 0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, ErrSignal, False)
                     Case 4
-                        Call CheckParameterMagnitude(TXT_Check, "Xt", 0, magnitudeValueTypeEnum.magnValueGreaterThan, 1, magnitudeValueTypeEnum.magnValueNoMore, ErrSignal, False)
+                        Call CheckParameterMagnitude(TXT_Check, "Xt", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 1, magnitudeValueTypeEnum.magnitudeEqualOrLessThan, ErrSignal, False)
                 End Select
 
                 If ErrSignal Then

@@ -392,7 +392,7 @@ ValidateEditEventArgsExit:
         ' The junction's alerts are re-checked only when the index is greater than zero.
         If CurrentJctIndex > 0 Then
             For i = 1 To JctObj(CurrentJctIndex).NumDesignAlerts
-                SetID = JctObj(CurrentJctIndex).DesignAlertID(i)
+                SetID = JctObj(CurrentJctIndex).DesignAlertSetID(i)
                 ListIndex = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, SetID)
                 ' Only alerts found in the refilled list are re-checked.
                 If ListIndex >= 0 Then

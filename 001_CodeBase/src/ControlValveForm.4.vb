@@ -284,7 +284,7 @@ Partial Friend Class ControlValveForm
 	Private Sub LoadUnits()
 
         With CMB_FlowAreaUnits
-            Call LoadUnitsInCombo(CMB_FlowAreaUnits, 1)
+            Call LoadUnitsInControl(CMB_FlowAreaUnits, 1)
             Call LoadAutoFillgrid()
         End With
 

@@ -539,14 +539,14 @@ Partial Friend Class ControlValveForm
             NumSaveDAIDs = .NumDesignAlerts
             ReDim SaveDAIDs(NumSaveDAIDs)
             For i = 1 To .NumDesignAlerts
-                SaveDAIDs(i) = .DesignAlert(i)
+                SaveDAIDs(i) = .DesignAlertSetID(i)
             Next i
             ' The list must be filled before the loop below checks items in it.
             DesignAlertMgr.FillDesignAlertCheckedList(LST_DesignAlerts, CV_DESIGNALERT_FILTER, True)
             For i = 1 To .NumDesignAlerts
                 ' Alerts below ALERTVERSION2 stay in SaveDAIDs but are never checked in the list.
                 If .DesignAlertVersion(i) >= ALERTVERSION2 Then
-                    ListIndex = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, FormJctObj.DesignAlert(i))
+                    ListIndex = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, FormJctObj.DesignAlertSetID(i))
                     If ListIndex >= 0 Then LST_DesignAlerts.SetItemChecked(ListIndex, True)
                 End If
             Next i

@@ -10,8 +10,6 @@ Partial Friend Class CurveFitConfigurationForm
 
 	'Business logic
 
-	Private Property PumpConfigDataStatus As ConfigStatus
-	
 	'Validation
 	Private Sub GRD_Data_ValidateEdit(ByVal eventSender As System.Object, ByVal eventArgs As C1.Win.C1FlexGrid.ValidateEditEventArgs) Handles GRD_Data.ValidateEdit
 		

@@ -117,13 +117,13 @@ Partial Friend Class CurveFitConfigurationForm
         If TXT_PORHigh.Text.Length > 0 And TXT_PORLow.Text.Length = 0 Or _
            TXT_PORLow.Text.Length > 0 And TXT_PORHigh.Text.Length() = 0 Then
             ' If there is a value specified in one but not in the other then check them both for validity but we don't compare High to Low
-            CommonControls.CheckParameterMagnitude(TXT_PORLow, "Low POR", 0, magnitudeValueTypeEnum.valueTypeGreaterThanEqualTo, 100, magnitudeValueTypeEnum.valueTypeGreaterThanEqualTo, numError, True)
+            CommonControls.CheckParameterMagnitude(TXT_PORLow, "Low POR", 0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 100, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, numError, True)
             ' The POR checks pass 0 and 100 as limits, while the AOR checks below pass 0 for both.
-            CommonControls.CheckParameterMagnitude(TXT_PORHigh, "High POR", 100, magnitudeValueTypeEnum.valueTypeGreaterThanEqualTo, 0, magnitudeValueTypeEnum.valueTypeGreaterThan, numError, True)
+            CommonControls.CheckParameterMagnitude(TXT_PORHigh, "High POR", 100, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0, magnitudeValueTypeEnum.magnitudeGreaterThan, numError, True)
         ElseIf TXT_PORHigh.Text.Length > 0 And TXT_PORLow.Text.Length > 0 Then
             ' If both have a value then check both and the Lo and Hi values for validity
-            CommonControls.CheckParameterMagnitude(TXT_PORLow, "Low POR", 0, magnitudeValueTypeEnum.valueTypeGreaterThanEqualTo, 100, magnitudeValueTypeEnum.valueTypeGreaterThanEqualTo, numError, False)
-            CommonControls.CheckParameterMagnitude(TXT_PORHigh, "High POR", 100, magnitudeValueTypeEnum.valueTypeGreaterThanEqualTo, 0, magnitudeValueTypeEnum.valueTypeGreaterThan, numError, False)
+            CommonControls.CheckParameterMagnitude(TXT_PORLow, "Low POR", 0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 100, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, numError, False)
+            CommonControls.CheckParameterMagnitude(TXT_PORHigh, "High POR", 100, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0, magnitudeValueTypeEnum.magnitudeGreaterThan, numError, False)
         End If
 
         ' The full-speed and minimum-speed AOR pairs follow the same one-filled and both-filled
@@ -131,22 +131,22 @@ Partial Friend Class CurveFitConfigurationForm
         If TXT_AORLowFlowFullSpeed.Text.Length > 0 And TXT_AORHighFlowFullSpeed.Text.Length = 0 Or _
          TXT_AORHighFlowFullSpeed.Text.Length > 0 And TXT_AORLowFlowFullSpeed.Text.Length = 0 Then
             ' If there is a value specified in one but not in the other then check them both for validity but we don't compare High to Low
-            CommonControls.CheckParameterMagnitude(TXT_AORLowFlowFullSpeed, "AOR Low Flow Full Speed", 0, magnitudeValueTypeEnum.valueTypeGreaterThanEqualTo, 0, magnitudeValueTypeEnum.valueTypeGreaterThan, numError, False)
-            CommonControls.CheckParameterMagnitude(TXT_AORHighFlowFullSpeed, "AOR High Flow Full Speed", 0, magnitudeValueTypeEnum.valueTypeGreaterThanEqualTo, 0, magnitudeValueTypeEnum.valueTypeGreaterThan, numError, False)
+            CommonControls.CheckParameterMagnitude(TXT_AORLowFlowFullSpeed, "AOR Low Flow Full Speed", 0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0, magnitudeValueTypeEnum.magnitudeGreaterThan, numError, False)
+            CommonControls.CheckParameterMagnitude(TXT_AORHighFlowFullSpeed, "AOR High Flow Full Speed", 0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0, magnitudeValueTypeEnum.magnitudeGreaterThan, numError, False)
         ElseIf TXT_AORLowFlowFullSpeed.Text.Length > 0 And TXT_AORHighFlowFullSpeed.Text.Length > 0 Then
             ' If both have a value then check both and the Lo and Hi values for validity
-            CommonControls.CheckParameterMagnitude(TXT_AORLowFlowFullSpeed, "AOR Low Flow Full Speed", 0, magnitudeValueTypeEnum.valueTypeGreaterThanEqualTo, 0, magnitudeValueTypeEnum.valueTypeGreaterThan, numError, False)
-            CommonControls.CheckParameterMagnitude(TXT_AORHighFlowFullSpeed, "AOR High Flow Full Speed", 0, magnitudeValueTypeEnum.valueTypeGreaterThanEqualTo, 0, magnitudeValueTypeEnum.valueTypeGreaterThan, numError, False)
+            CommonControls.CheckParameterMagnitude(TXT_AORLowFlowFullSpeed, "AOR Low Flow Full Speed", 0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0, magnitudeValueTypeEnum.magnitudeGreaterThan, numError, False)
+            CommonControls.CheckParameterMagnitude(TXT_AORHighFlowFullSpeed, "AOR High Flow Full Speed", 0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0, magnitudeValueTypeEnum.magnitudeGreaterThan, numError, False)
         End If
         If TXT_AORLowFlowMinSpeed.Text.Length > 0 And TXT_AORHighFlowMinSpeed.Text.Length = 0 Or _
             TXT_AORHighFlowMinSpeed.Text.Length > 0 And TXT_AORLowFlowMinSpeed.Text.Length = 0 Then
             ' If there is a value specified in one but not in the other then check them both for validity but we don't compare High to Low
-            CommonControls.CheckParameterMagnitude(TXT_AORLowFlowMinSpeed, "AOR Low Flow Minimum Speed", 0, magnitudeValueTypeEnum.valueTypeGreaterThanEqualTo, 0, magnitudeValueTypeEnum.valueTypeGreaterThan, numError, False)
-            CommonControls.CheckParameterMagnitude(TXT_AORHighFlowMinSpeed, "AOR High Flow Minimum Speed", 0, magnitudeValueTypeEnum.valueTypeGreaterThanEqualTo, 0, magnitudeValueTypeEnum.valueTypeGreaterThan, numError, False)
+            CommonControls.CheckParameterMagnitude(TXT_AORLowFlowMinSpeed, "AOR Low Flow Minimum Speed", 0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0, magnitudeValueTypeEnum.magnitudeGreaterThan, numError, False)
+            CommonControls.CheckParameterMagnitude(TXT_AORHighFlowMinSpeed, "AOR High Flow Minimum Speed", 0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0, magnitudeValueTypeEnum.magnitudeGreaterThan, numError, False)
         ElseIf TXT_AORLowFlowMinSpeed.Text.Length > 0 And TXT_AORHighFlowMinSpeed.Text.Length > 0 Then
             ' If both have a value then check both and the Lo and Hi values for validity
-            CommonControls.CheckParameterMagnitude(TXT_AORLowFlowMinSpeed, "AOR Low Flow Minimum Speed", 0, magnitudeValueTypeEnum.valueTypeGreaterThanEqualTo, 0, magnitudeValueTypeEnum.valueTypeGreaterThan, numError, False)
-            CommonControls.CheckParameterMagnitude(TXT_AORHighFlowMinSpeed, "AOR High Flow Minimum Speed", 0, magnitudeValueTypeEnum.valueTypeGreaterThanEqualTo, 0, magnitudeValueTypeEnum.valueTypeGreaterThan, numError, False)
+            CommonControls.CheckParameterMagnitude(TXT_AORLowFlowMinSpeed, "AOR Low Flow Minimum Speed", 0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0, magnitudeValueTypeEnum.magnitudeGreaterThan, numError, False)
+            CommonControls.CheckParameterMagnitude(TXT_AORHighFlowMinSpeed, "AOR High Flow Minimum Speed", 0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0, magnitudeValueTypeEnum.magnitudeGreaterThan, numError, False)
         End If
 
         ' numError is the only result read from the checks above.

@@ -551,14 +551,14 @@ Partial Friend Class CurveFitConfigurationForm
                 Next ConstIndex
                 ColCurveFitConstants(ColCount).NumConstants = .NumCurveFitConsts((ColPropertyObjIndex(ColCount)), -1)
                 Select Case ColPropertyObjIndex(ColCount)
-                    Case fluidPropertyTypeEnum.Enthalpy
+                    Case fluidPropertyTypeEnum.fluidPropertyEnthalpy
                         For ConstIndex = 0 To .NumCurveFitConsts((ColPropertyObjIndex(ColCount)), -1) - 1
                             ' Enthalpy and density constants are read per curve, using the offset
                             ' from that property's first column. For example, FirstEnthalpyCol + 2
                             ' reads curve 2. Other properties read curve 1.
                             ColCurveFitConstants(ColCount).ConstVal(ConstIndex) = .CurveFitConstant((ColPropertyObjIndex(ColCount)), ConstIndex, ColCount - FirstEnthalpyCol)
                         Next ConstIndex
-                    Case fluidPropertyTypeEnum.Density
+                    Case fluidPropertyTypeEnum.fluidPropertyDensity
                         For ConstIndex = 0 To .NumCurveFitConsts((ColPropertyObjIndex(ColCount)), -1) - 1
                             ColCurveFitConstants(ColCount).ConstVal(ConstIndex) = .CurveFitConstant((ColPropertyObjIndex(ColCount)), ConstIndex, ColCount - FirstDensityCol)
                         Next ConstIndex

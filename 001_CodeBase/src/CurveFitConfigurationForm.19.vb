@@ -255,7 +255,7 @@ Partial Friend Class CurveFitConfigurationForm
         CommonControls.SetGridMaxRows(GRD_Data, 3)
 
         'load the combo boxes
-        Call UNITS.LoadUnitsInCombo(CMB_ImpellerDiaUnits, 10)
+        Call UNITS.LoadUnitsInControl(CMB_ImpellerDiaUnits, 10)
 
         'load the list boxes
         Call LoadCurveFitTypes(LST_CurveFitType, 0, True)

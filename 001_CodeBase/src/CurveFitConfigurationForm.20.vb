@@ -501,9 +501,9 @@ Partial Friend Class CurveFitConfigurationForm
                 Else
                     ' Density and density table share units: when one of them is fitted, the other
                     ' keeps its existing units instead of being reset to None.
-                    If j = GlobalMod.fluidPropertyTypeEnum.fluidpropDensity And .PhysicalPropertyIsPolynomial(GlobalMod.fluidPropertyTypeEnum.fluidpropDensityTable) Then
+                    If j = GlobalMod.fluidPropertyTypeEnum.fluidPropertyDensity And .PhysicalPropertyIsPolynomial(GlobalMod.fluidPropertyTypeEnum.fluidPropertyDensityTable) Then
                         'don't do anything, special case
-                    ElseIf j = GlobalMod.fluidPropertyTypeEnum.fluidpropDensityTable And .PhysicalPropertyIsPolynomial(GlobalMod.fluidPropertyTypeEnum.fluidpropDensity) Then
+                    ElseIf j = GlobalMod.fluidPropertyTypeEnum.fluidPropertyDensityTable And .PhysicalPropertyIsPolynomial(GlobalMod.fluidPropertyTypeEnum.fluidPropertyDensity) Then
                         'don't do anything, special case
                     Else
                         .PropertyUnits(j) = "None"

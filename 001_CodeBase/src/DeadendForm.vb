@@ -747,7 +747,7 @@ Friend Class DeadendForm
             ' alerts still gives a one-element array.
             ReDim SaveDAIDs(NumSaveDAIDs)
             For x = 1 To .NumDesignAlerts
-                SaveDAIDs(x) = .DesignAlertID(x)
+                SaveDAIDs(x) = .DesignAlertSetID(x)
             Next
             Call DesignAlertMgr.FillDesignAlertCheckedList(Me.LST_DesignAlerts, 1, False)
             'Now set the items currently in use as checked for this junction
@@ -755,7 +755,7 @@ Friend Class DeadendForm
                 ' Only alerts stored at version 2 or higher are checked in the list. Older entries
                 ' stay unchecked and are not re-added by Transfer_DeadEnd_Data.
                 If .DesignAlertVersion(x) >= 2 Then
-                    ListIndex = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, .DesignAlertID(x))
+                    ListIndex = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, .DesignAlertSetID(x))
                     If ListIndex >= 0 Then LST_DesignAlerts.SetItemChecked(ListIndex, True)
                 End If
             Next x
@@ -1351,7 +1351,7 @@ Friend Class DeadendForm
         'Will need to check the list of current after this
         If CurrentJctIndex > 0 Then
             For x = 1 To JctObj(CurrentJctIndex).NumDesignAlerts
-                ListIndex = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, JctObj(CurrentJctIndex).DesignAlertID(x))
+                ListIndex = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, JctObj(CurrentJctIndex).DesignAlertSetID(x))
                 If ListIndex >= 0 Then LST_DesignAlerts.SetItemChecked(ListIndex, True)
             Next x
         End If

@@ -172,7 +172,7 @@ Friend Class DiameterForm
         CMB_Size.BindStart()
 
         If matindex > 0 Then
-            With PipeMaterialList.Item(matindex)
+            With PipeMaterialList(matindex)
                 ' Size values are 1-based indices, so they match PipeSize(sizeindex) in
                 ' Load_User_PipeTypes. A material with no sizes gives an empty list.
                 For sizeindex = 1 To .NumSizes
@@ -358,7 +358,7 @@ Friend Class DiameterForm
 
         ' Type values are 1-based indices into PipeType, so a value of 0 or below loads nothing.
         If typeIndex > 0 Then
-            temptype = PipeMaterialList.Item(matIndex).PipeSize(sizeIndex).PipeType(typeIndex)
+            temptype = PipeMaterialList(matIndex).PipeSize(sizeIndex).PipeType(typeIndex)
             TXT_InnerDiameter.Text = ToSTR(temptype.ID)
 
             Call Load_Diameter_Units(CMB_InnerDiameterUnits)
@@ -543,7 +543,7 @@ Friend Class DiameterForm
             CMB_Type.BindStart()
             ' Both indices are 1-based, so a value of 0 or below leaves the type list empty.
             If imaterial > 0 And isize > 0 Then
-                With PipeMaterialList.Item(imaterial).PipeSize(isize)
+                With PipeMaterialList(imaterial).PipeSize(isize)
                     For itype = 1 To .NumTypes
                         CMB_Type.AFTListAdd(.PipeType(itype).Name, itype)
                     Next

@@ -513,14 +513,14 @@ ErrHandler:
         ' LoadFlag stays True for the whole fill and is cleared only on the normal exit path.
         LoadFlag = True
 
-        With COMPDATA.CustomJctObj.Item(CustomIndex)
+        With COMPDATA.CustomJctObj(CustomIndex)
             .SetUpCustomData(TempNumber, DummyName)
-            FormJctObj.SetInternalToCustomJct(COMPDATA.CustomJctObj.Item(CustomIndex))
+            FormJctObj.SetInternalToCustomJct(COMPDATA.CustomJctObj(CustomIndex))
             ' The snapshot is taken right after the copy and before TransferOptimizationData or
             ' Load_ElbowData run. OriginalCustomData therefore holds the stored custom values, not
             ' anything read from the form.
             OriginalCustomData = FormJctObj.JElbow.BuildJctTypeData(True)
-            FormJctObj.CustomName = COMPDATA.CustomJctObj.Item(CustomIndex).CustomName
+            FormJctObj.CustomName = COMPDATA.CustomJctObj(CustomIndex).CustomName
 
             ' This writes the form's current sizing controls into JElbow before Load_ElbowData
             ' refreshes the controls. Moving it after Load_ElbowData would change which values end
@@ -528,7 +528,7 @@ ErrHandler:
             Call TransferOptimizationData()
 
             ' Runs only after SetInternalToCustomJct and the snapshot have used the unpacked data.
-            Call COMPDATA.CustomJctObj.Item(CustomIndex).UnloadCustomData()
+            Call COMPDATA.CustomJctObj(CustomIndex).UnloadCustomData()
             Call Load_ElbowData()
         End With 'CustomJctObj(CustomIndex)
 

@@ -281,14 +281,14 @@ Partial Friend Class ElbowForm
             NumSaveDAIDs = .NumDesignAlerts
             ReDim SaveDAIDs(NumSaveDAIDs)
             For i = 1 To .NumDesignAlerts
-                SaveDAIDs(i) = .DesignAlertDefID(i)
+                SaveDAIDs(i) = .DesignAlertSetID(i)
             Next i
             Call COMPDATA.DesignAlertMgr.FillDesignAlertCheckedList(LST_DesignAlerts, 1, False)
             For i = 1 To .NumDesignAlerts
                 ' Only alerts of version 2 or later are checked in the list. Saving re-adds every
                 ' checked alert as version 2.
                 If .DesignAlertVersion(i) >= 2 Then
-                    ConnPipeIdx = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, .DesignAlertDefID(i))
+                    ConnPipeIdx = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, .DesignAlertSetID(i))
                     If ConnPipeIdx >= 0 Then
                         LST_DesignAlerts.SetItemChecked(ConnPipeIdx, True)
                     End If

@@ -237,7 +237,6 @@ Partial Class FlowJctForm
 
     Private Sub LST_DesignAlerts_ItemCheck(ByVal sender As Object, ByVal e As System.Windows.Forms.ItemCheckEventArgs) Handles LST_DesignAlerts.ItemCheck
         If e.Index < 0 Then Exit Sub
-        Dim dummy As Integer
         Dim SetID, DAid As Integer
         ' ItemCheck fires before the item's checked state changes, so the new state is read from
         ' e.NewValue. Any state other than Unchecked converts to True.
@@ -249,7 +248,7 @@ Partial Class FlowJctForm
         ' Only positive ids are written to the junction. Any other result from the lookup leaves
         ' the junction's usage unchanged.
         If DAid > 0 Then
-            dummy = JctObj(CurrentJctIndex).UpdateDesignAlertUsage(DAid, UsageStatus)
+            Call JctObj(CurrentJctIndex).UpdateDesignAlertUsage(DAid, UsageStatus)
         End If
         CheckDesignAlertsOnTab()
     End Sub

@@ -550,7 +550,7 @@ Partial Friend Class GeneralComponentForm
 				' The dataset is rebuilt from the custom component's embedded data, so the file
 				' name and RefKey are set to "None" instead of a file.
 				FormJctObj.RawDataFileName = "None"
-                TempData = CustomJctObj(CustomIndex)(1).BuildDataSetData(True)
+                TempData = CustomJctObj(CustomIndex).RawDataSet(1).BuildDataSetData(True)
                 ' Parsing starts at position 1 of TempData.
                 TempIdx = 1
                 TempRawDataObj.ParseDataSetData(TempData, TempIdx, True)

@@ -121,19 +121,19 @@ Partial Friend Class GeneralComponentForm
                 TXT_Check.Text = .EditText
                 Select Case eventArgs.Col
                     Case 1
-                        CheckParameterMagnitude(TXT_Check, "Diameter", 0.0, MagnitudeValueTypeEnum.LT, 0.0, MagnitudeValueTypeEnum.NoLimit, ErrorFlag, False)
+                        CheckParameterMagnitude(TXT_Check, "Diameter", 0.0, MagnitudeValueTypeEnum.magnitudeLessThan, 0.0, MagnitudeValueTypeEnum.magnitudeNoMaximum, ErrorFlag, False)
                     Case 2, 4
-                        CheckParameterMagnitude(TXT_Check, "Multiplier", 0.0, MagnitudeValueTypeEnum.LT, 0.0, MagnitudeValueTypeEnum.NoLimit, ErrorFlag, False)
+                        CheckParameterMagnitude(TXT_Check, "Multiplier", 0.0, MagnitudeValueTypeEnum.magnitudeLessThan, 0.0, MagnitudeValueTypeEnum.magnitudeNoMaximum, ErrorFlag, False)
 
                     Case 3
                         ' Column 3 is range-checked only for the Cv, K and Kv models (0, 1, 7).
                         ' Its label comes from header row 0.
                         Select Case GetOption(FRM_LossModel, -1)
                             Case 0, 1, 7
-                                CheckParameterMagnitude(TXT_Check, .TextMatrix(0, 3), 0.0, MagnitudeValueTypeEnum.LT, 0.0, MagnitudeValueTypeEnum.NoLimit, ErrorFlag, False)
+                                CheckParameterMagnitude(TXT_Check, .TextMatrix(0, 3), 0.0, MagnitudeValueTypeEnum.magnitudeLessThan, 0.0, MagnitudeValueTypeEnum.magnitudeNoMaximum, ErrorFlag, False)
                         End Select
                     Case 5
-                        CheckParameterMagnitude(TXT_Check, .TextMatrix(0, 5), 0.0, MagnitudeValueTypeEnum.LE, 0.0, MagnitudeValueTypeEnum.NoLimit, ErrorFlag, False)
+                        CheckParameterMagnitude(TXT_Check, .TextMatrix(0, 5), 0.0, MagnitudeValueTypeEnum.magnitudeEqualOrLessThan, 0.0, MagnitudeValueTypeEnum.magnitudeNoMaximum, ErrorFlag, False)
 
                 End Select
                 If ErrorFlag Then
@@ -510,16 +510,16 @@ EventExitSub:
                 ChkJctNum(Me, ErrorFlag)
             End If
         End If
-        CheckParameterMagnitude(TXT_Loss, "Loss Factor", 0.0, MagnitudeValueTypeEnum.LT, 0.0, MagnitudeValueTypeEnum.NoLimit, ErrorFlag, False)
+        CheckParameterMagnitude(TXT_Loss, "Loss Factor", 0.0, MagnitudeValueTypeEnum.magnitudeLessThan, 0.0, MagnitudeValueTypeEnum.magnitudeNoMaximum, ErrorFlag, False)
         CheckSpecWinPressure(TXT_InitialPressure, CMB_InitialPressureUnits, "Initial Pressure", ErrorFlag, OPT_InitialPressure_Pressure.Checked)
         CheckSpecWinTemperature(TXT_InitialTemperature, CMB_InitialTemperatureUnits, ErrorFlag)
-        CheckParameterMagnitude(TXT_DesignFactorJct, "Design Factor", 0.0, MagnitudeValueTypeEnum.LE, 0.0, MagnitudeValueTypeEnum.NoLimit, ErrorFlag, False)
+        CheckParameterMagnitude(TXT_DesignFactorJct, "Design Factor", 0.0, MagnitudeValueTypeEnum.magnitudeEqualOrLessThan, 0.0, MagnitudeValueTypeEnum.magnitudeNoMaximum, ErrorFlag, False)
 
         ' Base area is checked only while its box is enabled. A disabled box may hold stale text.
         If TXT_UserBaseArea.Enabled Then
-            CheckParameterMagnitude(TXT_UserBaseArea, "Base Area/Diameter", 0.0, MagnitudeValueTypeEnum.LE, 0.0, MagnitudeValueTypeEnum.NoLimit, ErrorFlag, False)
+            CheckParameterMagnitude(TXT_UserBaseArea, "Base Area/Diameter", 0.0, MagnitudeValueTypeEnum.magnitudeEqualOrLessThan, 0.0, MagnitudeValueTypeEnum.magnitudeNoMaximum, ErrorFlag, False)
         End If
-        CheckParameterMagnitude(TXT_RestrictedArea, "CdA", 0.0, MagnitudeValueTypeEnum.LE, 0.0, MagnitudeValueTypeEnum.NoLimit, ErrorFlag, False)
+        CheckParameterMagnitude(TXT_RestrictedArea, "CdA", 0.0, MagnitudeValueTypeEnum.magnitudeEqualOrLessThan, 0.0, MagnitudeValueTypeEnum.magnitudeNoMaximum, ErrorFlag, False)
         TempRawDataOverwrite = 0
         If Not TempRawDataObj Is Nothing Then
             CheckRawData(TempRawDataObj, "variable loss raw data set", TempRawDataOverwrite, FormJctObj.Number)

@@ -250,7 +250,7 @@ Partial Friend Class GeneralComponentForm
             NumSaveDAIDs = .NumDesignAlerts
             ReDim SaveDAIDs(NumSaveDAIDs)
             For I = 1 To .NumDesignAlerts
-                SaveDAIDs(I) = .DesignAlertId(I)
+                SaveDAIDs(I) = .DesignAlertSetID(I)
             Next I
 
             DesignAlertMgr.FillDesignAlertCheckedList(LST_DesignAlerts, 1, False)
@@ -258,7 +258,7 @@ Partial Friend Class GeneralComponentForm
                 ' Only version 2 and later alerts are ticked, though every alert ID is kept in
                 ' SaveDAIDs.
                 If .DesignAlertVersion(I) >= 2 Then
-                    JctIndex = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, .DesignAlertId(I))
+                    JctIndex = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, .DesignAlertSetID(I))
                     If JctIndex >= 0 Then LST_DesignAlerts.SetItemChecked(JctIndex, True)
                 End If
             Next I

@@ -92,7 +92,7 @@ Public Class GuideDirectionBubble
     Public Function checkheight() As Single
 
         Dim grfPath As New System.Drawing.Drawing2D.GraphicsPath
-        Dim G As Graphics = Me.lblDesc.CreateGraphics
+        Dim G As System.Drawing.Graphics = Me.lblDesc.CreateGraphics
         Dim ProposedSize As New Size(Me.lblDesc.Width, 1000) ' Arbitrary size
         ' The text wraps at the label's width; the 1000 height is only an upper bound. For
         ' example, text 30 px high plus a top padding of 12 gives 42.

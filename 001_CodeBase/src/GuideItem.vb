@@ -396,7 +396,7 @@ Public Class GuideItem
     ''' padding and the border's top padding. A measured 26 gives 26 + 4 + 2 + 4 = 36.
     ''' </summary>
     Friend Function GetCaptionHeight() As Integer
-        Dim g As Graphics = Me.lblCaption.CreateGraphics
+        Dim g As System.Drawing.Graphics = Me.lblCaption.CreateGraphics
         Dim h As Single = g.MeasureString(Me.lblCaption.Text, Me.lblCaption.Font, Me.lblCaption.Width).Height + Me.lblCaption.Padding.Top
         Dim t As Single = h + Me.pnlBorder.Padding.Top + Me.lblCaption.Padding.Bottom
         Return CInt(t)

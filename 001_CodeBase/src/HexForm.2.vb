@@ -710,7 +710,7 @@ Partial Friend Class HexForm
             TempRawDataObj = Nothing
             TempRawDataObj = New CRawDataSet
             FormJctObj.RawDataFileName = "None"
-            s = COMPDATA.CustomJctObj(CustomIndex)(1).BuildDataSetData(True)
+            s = COMPDATA.CustomJctObj(CustomIndex).RawDataSet(1).BuildDataSetData(True)
             ' n is passed to ParseDataSetData starting at 1.
             n = 1
             TempRawDataObj.ParseDataSetData(s, n, True)

@@ -61,7 +61,7 @@ Partial Friend Class HexForm
                   DataSetIndex = _
                         COMPDATA.RawDataManager.GetDataSetIndex( _
                         .HeatRateRawDataFileName)
-                  DataSetOut = COMPDATA.RawDataManager.Item(DataSetIndex)
+                  DataSetOut = COMPDATA.RawDataManager.RawDataSet(DataSetIndex)
                   ' A data set found by file name counts as having points without checking its
                   ' point count.
                   PointsExist = True

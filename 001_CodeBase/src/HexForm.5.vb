@@ -247,6 +247,16 @@ Partial Friend Class HexForm
             End If
         End With
     End Sub
+    Private Sub CheckDesignAlertsOnTab()
+        With TAB_DesignAlerts
+            .Text = VB.Trim(TAB_DesignAlerts.Text)
+            If LST_DesignAlerts.CheckedItems.Count > 0 Then
+                .ImageIndex = 3
+            Else
+                .ImageIndex = -1
+            End If
+        End With
+    End Sub
     Private Sub TXT_Friction_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles TXT_Friction.Leave
         Dim ErrorMessage As String
         Dim Answer As Single

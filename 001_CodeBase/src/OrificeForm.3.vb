@@ -606,7 +606,7 @@ EXIT_HANDLER:
                 ' Both the form object's file name and the set's RefKey are set to "None".
                 FormJctObj.RawDataFileName = "None"
                 ' Raw data set 1 is the only one copied into the temporary set.
-                RawDataString = CustomJctObj(CustomIndex)(1).BuildDataSetData(True)
+                RawDataString = CustomJctObj(CustomIndex).RawDataSet(1).BuildDataSetData(True)
                 RawDataSetIndex = 1
                 TempRawDataObj.ParseDataSetData(RawDataString, RawDataSetIndex, True)
                 ' RefKey is set after parsing, so the parse cannot overwrite it.

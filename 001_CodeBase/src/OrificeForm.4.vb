@@ -304,11 +304,11 @@ Partial Friend Class OrificeForm
 					
 					Case 1 'Diameter
 						
-	                    CheckParameterMagnitude(TXT_Check, "Diameter", 0, MagnitudeValueTypeEnum.GREATER_THAN_OR_EQUAL_TO, 0, MagnitudeValueTypeEnum.RESTRICTED_TO, BadMagnitude, False)
+	                    CheckParameterMagnitude(TXT_Check, "Diameter", 0, MagnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0, MagnitudeValueTypeEnum.RESTRICTED_TO, BadMagnitude, False)
 						
 					Case 2 'Multiplier
 						
-	                    CheckParameterMagnitude(TXT_Check, "Multiplier", 0, MagnitudeValueTypeEnum.GREATER_THAN_OR_EQUAL_TO, 0, MagnitudeValueTypeEnum.RESTRICTED_TO, BadMagnitude, False)
+	                    CheckParameterMagnitude(TXT_Check, "Multiplier", 0, MagnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0, MagnitudeValueTypeEnum.RESTRICTED_TO, BadMagnitude, False)
 						
 					Case 3 'Minor Loss Coefficient
 						
@@ -317,7 +317,7 @@ Partial Friend Class OrificeForm
 	                    Select Case GetOption(FRM_LossModel, -1)
 	                        Case OptionTypeEnum.OPTION_SHAPES, OptionTypeEnum.OPTION_IDEL_CHIK
 	                            ' The header text of column 3 is used as the name in the message.
-	                            CheckParameterMagnitude(TXT_Check, (.TextMatrix(0, 3)), 0, MagnitudeValueTypeEnum.GREATER_THAN_OR_EQUAL_TO, 0, MagnitudeValueTypeEnum.RESTRICTED_TO, BadMagnitude, False)
+	                            CheckParameterMagnitude(TXT_Check, (.TextMatrix(0, 3)), 0, MagnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0, MagnitudeValueTypeEnum.RESTRICTED_TO, BadMagnitude, False)
 	                    End Select
 				
 				End Select

@@ -347,6 +347,17 @@ Partial Friend Class OrificeForm
 		End With
 	End Sub
 	
+	Private Sub CheckDesignAlertsOnTab()
+		With TAB_DesignAlerts
+			.Text = Trim(TAB_DesignAlerts.Text)
+			If LST_DesignAlerts.CheckedItems.Count > 0 Then
+				.ImageIndex = 3
+			Else
+				.ImageIndex = -1
+			End If
+		End With
+	End Sub
+	
 	Private Sub SetConnectedPipeLabels()
 		If EXE_Mode Then
 			On Error Resume Next

@@ -359,22 +359,22 @@ Partial Friend Class PipeForm
                             .ComboList = IntConvSourceText(0)
                         Case 2
                             If InsulationExists Then
-                                .ComboList = Me(1) & DataComboString & Me(0)
+                                .ComboList = Me.KSourceText(1) & DataComboString & Me.KSourceText(0)
                             Else
-                                .ComboList = Me(0)
+                                .ComboList = Me.KSourceText(0)
                             End If
                         Case 3, 4, 5
                             ' Each source is offered only when its data exists. For example, if
                             ' custom insulations exist but this type has none, the list holds
-                            ' Me(2) and Me(0).
+                            ' KSourceText(2) and KSourceText(0).
                             If CustomInsulationExists And NeedsCustInsulation Then
-                                .ComboList = Me(2) & DataComboString & Me(1) & DataComboString & Me(0)
+                                .ComboList = Me.KSourceText(2) & DataComboString & Me.KSourceText(1) & DataComboString & Me.KSourceText(0)
                             ElseIf CustomInsulationExists Then
-                                .ComboList = Me(1) & DataComboString & Me(0)
+                                .ComboList = Me.KSourceText(1) & DataComboString & Me.KSourceText(0)
                             ElseIf NeedsCustInsulation Then
-                                .ComboList = Me(2) & DataComboString & Me(0)
+                                .ComboList = Me.KSourceText(2) & DataComboString & Me.KSourceText(0)
                             Else
-                                .ComboList = Me(0)
+                                .ComboList = Me.KSourceText(0)
                             End If
                     End Select
                 Case 3

@@ -280,11 +280,11 @@ Partial Friend Class PipeForm
             ' that SetupInsulationDataNames switches on.
             If DatabaseInsulationFound And CustomInsulationFound Then
                 'Databases 
-                .AFTListAdd(Me(1), 1)
+                .AFTListAdd(Me.KSourceText(1), 1)
                 'User Specified
-                .AFTListAdd(Me(2), 2)
+                .AFTListAdd(Me.KSourceText(2), 2)
                 'None 
-                .AFTListAdd(Me(0), 0)
+                .AFTListAdd(Me.KSourceText(0), 0)
                 .BindEnd()
 
                 If OldIndex <> -1 Then
@@ -297,8 +297,8 @@ Partial Friend Class PipeForm
 
             ElseIf DatabaseInsulationFound Then
 
-                .AFTListAdd(Me(1), 1)
-                .AFTListAdd(Me(0), 0)
+                .AFTListAdd(Me.KSourceText(1), 1)
+                .AFTListAdd(Me.KSourceText(0), 0)
                 .BindEnd()
 
                 If OldIndex <> -1 Then
@@ -309,8 +309,8 @@ Partial Friend Class PipeForm
 
             ElseIf CustomInsulationFound Then
 
-                .AFTListAdd(Me(2), 2)
-                .AFTListAdd(Me(0), 0)
+                .AFTListAdd(Me.KSourceText(2), 2)
+                .AFTListAdd(Me.KSourceText(0), 0)
                 .BindEnd()
 
                 If OldIndex <> -1 Then
@@ -319,7 +319,7 @@ Partial Friend Class PipeForm
                     .AFTListSetSelectedItem(2)
                 End If
             Else
-                .AFTListAdd(Me(0), 0)
+                .AFTListAdd(Me.KSourceText(0), 0)
                 .BindEnd()
 
                 If OldIndex <> -1 Then
@@ -405,14 +405,14 @@ Partial Friend Class PipeForm
                 ' The wall source is the database only when the material has data set 1. The wall
                 ' thickness is filled only when a material is selected.
                 If COMPDATA.PipeMaterialList(materialIndex).DataExists(1) Then
-                    .TextMatrix(2, 2) = Me(Database)
+                    .TextMatrix(2, 2) = Me.KSourceText(Database)
                     .TextMatrix(2, 3) = "From Database"
                 Else
-                    .TextMatrix(2, 2) = Me(0)
+                    .TextMatrix(2, 2) = Me.KSourceText(0)
                 End If
                 SetThicknessInGrid(2) 'only applicable to MST's
             Else
-                .TextMatrix(2, 2) = Me(0)
+                .TextMatrix(2, 2) = Me.KSourceText(0)
 
             End If
             'force a valid check of row 2
@@ -422,23 +422,23 @@ Partial Friend Class PipeForm
             If typeIndex > 0 Then
                 type = COMPDATA.PipeMaterialList(materialIndex).PipeSize(sizeIndex).PipeType(typeIndex)
                 If type.NumInsulationDataSets > 0 Then
-                    Me.GRD_HeatTransfer.TextMatrix(3, 2) = Me(Database)
+                    Me.GRD_HeatTransfer.TextMatrix(3, 2) = Me.KSourceText(Database)
                     Me.GRD_HeatTransfer.TextMatrix(3, 3) = type.InsulationDataSetAndDatabaseDefault
                     Me.GRD_HeatTransfer.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpChecked, 3, 1) = C1.Win.C1FlexGrid.Classic.CellCheckedSettings.flexChecked
                     SetThicknessInGrid(3)
                 Else
-                    Me.GRD_HeatTransfer.TextMatrix(3, 2) = Me(0)
+                    Me.GRD_HeatTransfer.TextMatrix(3, 2) = Me.KSourceText(0)
                 End If
                 type = Nothing
             Else
-                .TextMatrix(3, 2) = Me(0)
+                .TextMatrix(3, 2) = Me.KSourceText(0)
             End If
             ' Row 3 goes through the same edit handling as row 2 once its source is set.
             Call Me.GRD_HeatTransfer_AfterEdit(Me.GRD_HeatTransfer, New C1.Win.C1FlexGrid.RowColEventArgs(3, 2))
 
             ' Insulation layers 2 and 3 always start with no source.
-            .TextMatrix(4, 2) = Me(0)
-            .TextMatrix(5, 2) = Me(0)
+            .TextMatrix(4, 2) = Me.KSourceText(0)
+            .TextMatrix(5, 2) = Me.KSourceText(0)
 
             For index = 0 To .Cols - 1 'col headers
                 .FixedAlignment(index) = C1.Win.C1FlexGrid.Classic.AlignmentSettings.flexAlignCenterBottom
@@ -527,9 +527,9 @@ Partial Friend Class PipeForm
                         Case 1 'annulus
                             ' Each dimension is checked against a lower bound of zero, exclusive.
                             ' A failed check exits with the diameter box blank.
-                            CheckParameterMagnitude(Me.TXT_NonCylinder1, "Outer Pipe ID", 0, magnitudeValueTypeEnum.ValueIsExclusive, 0, magnitudeValueTypeEnum.ValueIsOpen, inputError)
+                            CheckParameterMagnitude(Me.TXT_NonCylinder1, "Outer Pipe ID", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, inputError)
                             If inputError Then Exit Sub
-                            CheckParameterMagnitude(Me.TXT_NonCylinder2, "Inner Pipe OD", 0, magnitudeValueTypeEnum.ValueIsExclusive, 0, magnitudeValueTypeEnum.ValueIsOpen, inputError)
+                            CheckParameterMagnitude(Me.TXT_NonCylinder2, "Inner Pipe OD", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, inputError)
                             If inputError Then Exit Sub
 
                             archFinish = UNITS.Convert_To_Feet(Me.CMB_NonCylinder1Units.Text) * CommonNumbers.CSingle(Me.TXT_NonCylinder1.Text)
@@ -545,7 +545,7 @@ Partial Friend Class PipeForm
                             ' the selected diameter units.
                             Dh_Inner = UNITS.Convert_From_Feet(Me.CMB_InnerDiameterUnits.Text) * (archFinish - archStart)
                         Case 2 'coil
-                            CheckParameterMagnitude(Me.TXT_NonCylinder1, "Coil Diameter", 0, magnitudeValueTypeEnum.ValueIsExclusive, 0, magnitudeValueTypeEnum.ValueIsOpen, inputError)
+                            CheckParameterMagnitude(Me.TXT_NonCylinder1, "Coil Diameter", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, inputError)
                             If inputError Then Exit Sub
                             archStart = UNITS.Convert_To_Feet_Squared(Me.CMB_NonCylinder1Units.Text) * CommonNumbers.CSingle(Me.TXT_NonCylinder1.Text)
                             archFinish = UNITS.Convert_To_Feet(Me.CMB_NonCylinder2Units.Text) * CommonNumbers.CSingle(Me.TXT_NonCylinder2.Text)
@@ -553,9 +553,9 @@ Partial Friend Class PipeForm
                             ' length, giving 4A/P; for example 0.01 ft² over 0.4 ft gives 0.1 ft.
                             Dh_Inner = UNITS.Convert_From_Feet(Me.CMB_InnerDiameterUnits.Text) * (4 * archStart / archFinish)
                         Case 4 'duct
-                            CheckParameterMagnitude(Me.TXT_NonCylinder1, "Duct Width", 0, magnitudeValueTypeEnum.ValueIsExclusive, 0, magnitudeValueTypeEnum.ValueIsOpen, inputError)
+                            CheckParameterMagnitude(Me.TXT_NonCylinder1, "Duct Width", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, inputError)
                             If inputError Then Exit Sub
-                            CheckParameterMagnitude(Me.TXT_NonCylinder2, "Duct Height", 0, magnitudeValueTypeEnum.ValueIsExclusive, 0, magnitudeValueTypeEnum.ValueIsOpen, inputError)
+                            CheckParameterMagnitude(Me.TXT_NonCylinder2, "Duct Height", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, inputError)
                             If inputError Then Exit Sub
 
                             archStart = UNITS.Convert_To_Feet(Me.CMB_NonCylinder1Units.Text) * CommonNumbers.CSingle(Me.TXT_NonCylinder1.Text)

@@ -45,7 +45,7 @@ Partial Friend Class PipeForm
             For RowNumber = 3 To 5
                 If Not Me.CellEditable(RowNumber, ColNumber) Then
                     SetGridCellColor(Me.GRD_HeatTransfer, Color.LightGray, RowNumber, ColNumber)
-                ElseIf Me.get_KSourceIndex(.TextMatrix(RowNumber, DataEnum.Gcol_HT.Source)) <> 0 Then
+                ElseIf Me.KSourceIndex(.TextMatrix(RowNumber, DataEnum.Gcol_HT.Source)) <> 0 Then
                     SetGridCellColor(Me.GRD_HeatTransfer, SystemColors.Window, RowNumber, ColNumber)
                 ElseIf HighlightOn And .Cell(CellPropertySettings.flexcpChecked, RowNumber, 1) = CellCheckedSettings.flexChecked Then
                     SetGridCellColor(Me.GRD_HeatTransfer, JUNCTION.GetHighlightColor(), RowNumber, ColNumber)
@@ -316,8 +316,8 @@ Partial Friend Class PipeForm
 				Else
                     .HTResistance(LocalHTRes).InternalResistanceFlag = 0
 				End If
-				.HTResistance(LocalHTRes).ConductivitySourceType = CInteger(ToSTR(Me.get_KSourceIndex(Me.CMB_InsulationDataSource.Text)), False)
-				Select Case Me.get_KSourceIndex(Me.CMB_InsulationDataSource.Text)
+				.HTResistance(LocalHTRes).ConductivitySourceType = CInteger(ToSTR(Me.KSourceIndex(Me.CMB_InsulationDataSource.Text)), False)
+				Select Case Me.KSourceIndex(Me.CMB_InsulationDataSource.Text)
 					Case 0
 					' For sources 1 and 2 the conductivity is looked up from the source name, so
 					' -1 is stored in its place; for source 0 the existing conductivity is left as
@@ -404,8 +404,8 @@ Partial Friend Class PipeForm
 					
 					ColNumber = DataEnum.Gcol_HT.Source
 					For RowNumber = 2 To 5
-						.HTResistance(RowNumber).ConductivitySourceType = CInteger(ToSTR(Me.get_KSourceIndex(GRD_HeatTransfer.TextMatrix(RowNumber, ColNumber))), False)
-						Select Case Me.get_KSourceIndex(GRD_HeatTransfer.TextMatrix(RowNumber, ColNumber))
+						.HTResistance(RowNumber).ConductivitySourceType = CInteger(ToSTR(Me.KSourceIndex(GRD_HeatTransfer.TextMatrix(RowNumber, ColNumber))), False)
+						Select Case Me.KSourceIndex(GRD_HeatTransfer.TextMatrix(RowNumber, ColNumber))
 							Case 0
                                 ' The column after Source holds either a typed conductivity
                                 ' (source 0) or a source name (sources 1 and 2), matching how

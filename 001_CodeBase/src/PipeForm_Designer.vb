@@ -529,7 +529,7 @@ Partial Friend Class PipeForm
 
         If Len(TXT_InnerDiameter.Text) > 0 Then
             ' The diameter must be greater than 0. CancelFlag reports a failure.
-            Call CheckParameterMagnitude(TXT_InnerDiameter, "Diameter", 0, magnitudeValueTypeEnum.greaterThan, 0, , CancelFlag, False)
+            Call CheckParameterMagnitude(TXT_InnerDiameter, "Diameter", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, CancelFlag, False)
 
             If CancelFlag Then GoTo FieldIsWrong
 

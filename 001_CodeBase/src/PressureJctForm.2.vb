@@ -43,6 +43,14 @@ Partial Friend Class PressureJctForm
             FormUsage = Value
         End Set
     End Property
+    Public Property FormUsage() As specwinUsageEnum
+        Get
+            FormUsage = mvarFormUsage
+        End Get
+        Set(ByVal Value As specwinUsageEnum)
+            mvarFormUsage = Value
+        End Set
+    End Property
     Public Property cRawDataFileName() As String Implements iCommonJunctionForm.cRawDataFileName
         Get
             ' Always reads as an empty string, and assignments are discarded. This window keeps no

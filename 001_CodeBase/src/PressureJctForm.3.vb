@@ -305,7 +305,7 @@ Partial Friend Class PressureJctForm
 			For Index = 1 To .NumDesignAlerts
 				' Only alerts with version 2 or higher are checked in the list.
 				If .DesignAlertVersion(Index) >= 2 Then
-					idx = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, .Item(Index))
+					idx = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, .DesignAlertSetID(Index))
 					If idx >= 0 Then LST_DesignAlerts.SetItemChecked(idx, True)
 				End If
 			Next Index

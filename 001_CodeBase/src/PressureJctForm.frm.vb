@@ -705,10 +705,10 @@ Partial Friend Class PressureJctForm
 
         If CurrentJctIndex > 0 Then
             ' DAID here is a position in the junction's list, starting at 1, not an alert ID; the
-            ' ID comes from DesignAlertID. An ID no longer in the list gives a negative index and
+            ' ID comes from DesignAlertSetID. An ID no longer in the list gives a negative index and
             ' is skipped.
             For DAID As Integer = 1 To JctObj(CurrentJctIndex).NumDesignAlerts
-                i = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, JctObj(CurrentJctIndex).DesignAlertID(DAID))
+                i = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, JctObj(CurrentJctIndex).DesignAlertSetID(DAID))
                 If i >= 0 Then
                     LST_DesignAlerts.SetItemChecked(i, True)
                 End If

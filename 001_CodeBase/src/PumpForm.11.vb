@@ -110,32 +110,32 @@ Partial Friend Class PumpForm
         CheckSpecWinPressure(TXT_InitialPressure, CMB_InitialPressureUnits, "Initial Pressure", LocalSystemErr, OPT_InitialPressure_Pressure.Checked)
         CheckSpecWinTemperature(TXT_InitialTemperature, CMB_InitialTemperatureUnits, LocalSystemErr)
         ' Nominal efficiency must be above 0 and at most 100.
-        CheckParameterMagnitude(TXT_NominalEfficiency, "Nominal Efficiency", 0.0#, magnitudeValueTypeEnum.GreaterThan, 100.0#, magnitudeValueTypeEnum.LessEqual, LocalSystemErr, False)
+        CheckParameterMagnitude(TXT_NominalEfficiency, "Nominal Efficiency", 0.0#, magnitudeValueTypeEnum.magnitudeGreaterThan, 100.0#, magnitudeValueTypeEnum.magnitudeEqualOrLessThan, LocalSystemErr, False)
         If OPT_Type_FixedCompressionRatio.Checked Then
             ' A compression ratio must be at least 1. Otherwise the assigned flow or pressure only
             ' has to be non-negative.
-            CheckParameterMagnitude(TXT_AssignedFlowPressure, "Compression Ratio", 1.0#, magnitudeValueTypeEnum.GreaterEqual, 0.0#, magnitudeValueTypeEnum.NoConstraint, LocalSystemErr, False)
+            CheckParameterMagnitude(TXT_AssignedFlowPressure, "Compression Ratio", 1.0#, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0.0#, magnitudeValueTypeEnum.magnitudeNoMaximum, LocalSystemErr, False)
         Else
-            CheckParameterMagnitude(TXT_AssignedFlowPressure, "Compressor Flow/Pressure", 0.0#, magnitudeValueTypeEnum.GreaterEqual, 0.0#, magnitudeValueTypeEnum.NoConstraint, LocalSystemErr, False)
+            CheckParameterMagnitude(TXT_AssignedFlowPressure, "Compressor Flow/Pressure", 0.0#, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0.0#, magnitudeValueTypeEnum.magnitudeNoMaximum, LocalSystemErr, False)
         End If
 
-        CheckParameterMagnitude(TXT_Density, "Gas Density", 0.0#, magnitudeValueTypeEnum.GreaterThan, 0.0#, magnitudeValueTypeEnum.NoConstraint, LocalSystemErr, False)
-        CheckParameterMagnitude(TXT_PolytropicConstant, "Polytropic Constant", 0.0#, magnitudeValueTypeEnum.GreaterThan, 0.0#, magnitudeValueTypeEnum.NoConstraint, LocalSystemErr, False)
+        CheckParameterMagnitude(TXT_Density, "Gas Density", 0.0#, magnitudeValueTypeEnum.magnitudeGreaterThan, 0.0#, magnitudeValueTypeEnum.magnitudeNoMaximum, LocalSystemErr, False)
+        CheckParameterMagnitude(TXT_PolytropicConstant, "Polytropic Constant", 0.0#, magnitudeValueTypeEnum.magnitudeGreaterThan, 0.0#, magnitudeValueTypeEnum.magnitudeNoMaximum, LocalSystemErr, False)
 
         ' The setpoint is checked only for speed option 1. Options 1 and 2 need a positive flow,
         ' and options 4 and 6 are checked as a pressure.
         If GetOption(FRM_Speed, -1) = 1 Then
             Select Case GetOption(FRM_Control, -1)
                 Case 1, 2 'flow
-                    CheckParameterMagnitude(TXT_ControlSetpoint, "Flow", 0.0#, magnitudeValueTypeEnum.GreaterThan, 0.0#, magnitudeValueTypeEnum.NoConstraint, LocalSystemErr, False)
+                    CheckParameterMagnitude(TXT_ControlSetpoint, "Flow", 0.0#, magnitudeValueTypeEnum.magnitudeGreaterThan, 0.0#, magnitudeValueTypeEnum.magnitudeNoMaximum, LocalSystemErr, False)
                 Case 4, 6
                     'Checking against zero requested 2 May 2008
                     CheckSpecWinPressure(TXT_ControlSetpoint, CMB_ControlSetpointUnits, "Control Pressure", LocalSystemErr, True)
             End Select
         End If
 
-        CheckParameterMagnitude(TXT_Speed, "Speed", 0.0#, magnitudeValueTypeEnum.GreaterThan, 0.0#, magnitudeValueTypeEnum.NoConstraint, LocalSystemErr, False)
-        CheckParameterMagnitude(TXT_DesignFactorJct, "Design Factor", 0.0#, magnitudeValueTypeEnum.GreaterThan, 0.0#, magnitudeValueTypeEnum.NoConstraint, LocalSystemErr, False)
+        CheckParameterMagnitude(TXT_Speed, "Speed", 0.0#, magnitudeValueTypeEnum.magnitudeGreaterThan, 0.0#, magnitudeValueTypeEnum.magnitudeNoMaximum, LocalSystemErr, False)
+        CheckParameterMagnitude(TXT_DesignFactorJct, "Design Factor", 0.0#, magnitudeValueTypeEnum.magnitudeGreaterThan, 0.0#, magnitudeValueTypeEnum.magnitudeNoMaximum, LocalSystemErr, False)
 
         Index = GetOption(FRM_Control, -1)
         ' Control options 5 and 6 are not allowed together with a submerged pump.
@@ -173,15 +173,15 @@ Partial Friend Class PumpForm
         ' method is chosen.
         If GetOption(FRM_DeratingMethod, -1) >= 1 Then
             If GetOption(FRM_DeratingMethod, -1) = 1 Then
-                CheckParameterMagnitude(TXT_DeratePercentFines, "Slurry Percent Fines", 0.0#, magnitudeValueTypeEnum.GreaterEqual, 100.0#, magnitudeValueTypeEnum.LessEqual, LocalSystemErr, False)
+                CheckParameterMagnitude(TXT_DeratePercentFines, "Slurry Percent Fines", 0.0#, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 100.0#, magnitudeValueTypeEnum.magnitudeEqualOrLessThan, LocalSystemErr, False)
             ElseIf GetOption(FRM_DeratingMethod, -1) = 3 Then
-                CheckParameterMagnitude(TXT_UserHeadDerating, "User Head De-Rating", 0.0#, magnitudeValueTypeEnum.GreaterThan, 1.0#, magnitudeValueTypeEnum.LessEqual, LocalSystemErr, False)
-                CheckParameterMagnitude(TXT_UserFlowDerating, "User Flow De-Rating", 0.0#, magnitudeValueTypeEnum.GreaterThan, 1.0#, magnitudeValueTypeEnum.LessEqual, LocalSystemErr, False)
-                CheckParameterMagnitude(TXT_UserEffDerating, "User Efficiency De-Rating", 0.0#, magnitudeValueTypeEnum.GreaterThan, 1.0#, magnitudeValueTypeEnum.LessEqual, LocalSystemErr, False)
+                CheckParameterMagnitude(TXT_UserHeadDerating, "User Head De-Rating", 0.0#, magnitudeValueTypeEnum.magnitudeGreaterThan, 1.0#, magnitudeValueTypeEnum.magnitudeEqualOrLessThan, LocalSystemErr, False)
+                CheckParameterMagnitude(TXT_UserFlowDerating, "User Flow De-Rating", 0.0#, magnitudeValueTypeEnum.magnitudeGreaterThan, 1.0#, magnitudeValueTypeEnum.magnitudeEqualOrLessThan, LocalSystemErr, False)
+                CheckParameterMagnitude(TXT_UserEffDerating, "User Efficiency De-Rating", 0.0#, magnitudeValueTypeEnum.magnitudeGreaterThan, 1.0#, magnitudeValueTypeEnum.magnitudeEqualOrLessThan, LocalSystemErr, False)
             End If
 
             If GetOption(FRM_EffDerating, -1) = 1 Then
-                CheckParameterMagnitude(TXT_EffDerating, "User-Specified Efficiency De-Rating Factor", 0.0#, magnitudeValueTypeEnum.GreaterThan, 1.0#, magnitudeValueTypeEnum.LessEqual, LocalSystemErr, False)
+                CheckParameterMagnitude(TXT_EffDerating, "User-Specified Efficiency De-Rating Factor", 0.0#, magnitudeValueTypeEnum.magnitudeGreaterThan, 1.0#, magnitudeValueTypeEnum.magnitudeEqualOrLessThan, LocalSystemErr, False)
             End If
         End If
 
@@ -296,7 +296,7 @@ Partial Friend Class PumpForm
                 End If
                 OutMagFlag = False
                 NumValue = CSingle(.EditText, False, False)
-                CheckParameterMagnitudeAsValue(NumValue, .TextMatrix(0, eventArgs.Col), 0.0#, magnitudeValueTypeEnum.GreaterEqual, 0.0#, magnitudeValueTypeEnum.NoConstraint, True, "", OutMagFlag)
+                CheckParameterMagnitudeAsValue(NumValue, .TextMatrix(0, eventArgs.Col), 0.0#, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0.0#, magnitudeValueTypeEnum.magnitudeNoMaximum, True, "", OutMagFlag)
                 If OutMagFlag Then eventArgs.Cancel = True : Exit Sub
             End If
             eventArgs.Cancel = False

@@ -615,14 +615,14 @@ Partial Friend Class PumpForm
             NumSaveDAIDs = .NumDesignAlerts
             ReDim SaveDAIDs(NumSaveDAIDs)
             For N = 1 To .NumDesignAlerts
-                SaveDAIDs(N) = .DesignAlertID(N)
+                SaveDAIDs(N) = .DesignAlertSetID(N)
             Next N
 
             COMPDATA.DesignAlertMgr.FillDesignAlertCheckedList(LST_DesignAlerts, 21, True)
             For N = 1 To .NumDesignAlerts
                 ' Only alerts stored with version 2 or higher are shown checked.
                 If .DesignAlertVersion(N) >= 2 Then
-                    Index = CommonControls.Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, .DesignAlertID(N))
+                    Index = CommonControls.Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, .DesignAlertSetID(N))
                     If Index >= 0 Then
                         LST_DesignAlerts.SetItemChecked(Index, True)
                     End If

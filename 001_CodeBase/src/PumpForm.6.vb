@@ -58,11 +58,6 @@ Partial Friend Class PumpForm
             Return dummybtn
         End Get
     End Property
-    Public ReadOnly Property cFormJctObj() As CJctCommon Implements iSpecWinCurveData.cFormJctObj
-        Get
-            cFormJctObj = FormJctObj
-        End Get
-    End Property
     Public ReadOnly Property cGRD_Constants() As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic Implements iSpecWinCurveData.cGRD_Constants
         Get
             cGRD_Constants = GRD_Constants

@@ -313,7 +313,7 @@ Partial Friend Class PumpForm
 
             If COMPDATA.CustomJctObj(CustomIndex).IsThereRawData(RawDataIndex) Then
                 mvarRawDataFileName(j) = "None"
-                RawDataStr = COMPDATA.CustomJctObj(CustomIndex)(RawDataIndex).BuildDataSetData(True)
+                RawDataStr = COMPDATA.CustomJctObj(CustomIndex).RawDataSet(RawDataIndex).BuildDataSetData(True)
                 With mvarTempRawDataObj(j)
                     .ParseDataSetData(RawDataStr, 1, True)
                     .RefKey = "None"

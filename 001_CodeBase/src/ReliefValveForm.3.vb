@@ -38,7 +38,7 @@ Partial Friend Class ReliefValveForm
                 TempRawDataObj = New CRawDataSet
                 FormJctObj.RawDataFileName = "None"
 
-                TempData = CustomJctObj(CustomIndex)(1).BuildDataSetData
+                TempData = CustomJctObj(CustomIndex).RawDataSet(1).BuildDataSetData
                 StartPos = 1
                 TempRawDataObj.ParseDataSetData(TempData, StartPos)
                 TempRawDataObj.RefKey = "None"

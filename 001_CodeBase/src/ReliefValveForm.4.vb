@@ -176,7 +176,7 @@ Partial Friend Class ReliefValveForm
 			End If
 		End If
 		
-		CheckParameterMagnitude(TXT_RestrictedArea, "CdA", 0, magnitudeValueTypeEnum.magnitudeValueExclusive, 0, magnitudeValueTypeEnum.magnitudeValueNotUsed, Cancel, False)
+		CheckParameterMagnitude(TXT_RestrictedArea, "CdA", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, Cancel, False)
 		
 		If TXT_BackPressure.Enabled Then
 			If GetOption(FRM_ValveSetpoints, -1) = 1 Then
@@ -267,32 +267,32 @@ Partial Friend Class ReliefValveForm
 			Select Case GetOption(FRM_LossModel, -1)
 				Case 1
 					' A loss factor of exactly 0 is allowed here, unlike Cv and Kv.
-					CheckParameterMagnitude(TXT_Loss, "Loss Factor", 0, magnitudeValueTypeEnum.magnitudeValueInclusive, 0, magnitudeValueTypeEnum.magnitudeValueNotUsed, Cancel, False)
+					CheckParameterMagnitude(TXT_Loss, "Loss Factor", 0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, Cancel, False)
 				Case 0
-					CheckParameterMagnitude(TXT_Loss, "Valve Cv", 0, magnitudeValueTypeEnum.magnitudeValueExclusive, 1, magnitudeValueTypeEnum.magnitudeValueNotUsed, Cancel, False)
+					CheckParameterMagnitude(TXT_Loss, "Valve Cv", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 1, magnitudeValueTypeEnum.magnitudeNoMaximum, Cancel, False)
 					' For xt, FL and FD the range is above 0 and up to 1 inclusive. A value of 1
 					' passes and 0 fails. Cv, Kv and diameter have no upper limit because that
 					' bound is NotUsed.
-					CheckParameterMagnitude(TXT_xt, "Valve xt", 0, magnitudeValueTypeEnum.magnitudeValueExclusive, 1, magnitudeValueTypeEnum.magnitudeValueInclusive, Cancel, False)
-					CheckParameterMagnitude(TXT_FL, "FL", 0, magnitudeValueTypeEnum.magnitudeValueExclusive, 1, magnitudeValueTypeEnum.magnitudeValueInclusive, Cancel, False)
-					CheckParameterMagnitude(TXT_FD, "FD", 0, magnitudeValueTypeEnum.magnitudeValueExclusive, 1, magnitudeValueTypeEnum.magnitudeValueInclusive, Cancel, False)
-					CheckParameterMagnitude(TXT_ID, "Valve Inner Diameter", 0, magnitudeValueTypeEnum.magnitudeValueExclusive, 1, magnitudeValueTypeEnum.magnitudeValueNotUsed, Cancel, False)
+					CheckParameterMagnitude(TXT_xt, "Valve xt", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 1, magnitudeValueTypeEnum.magnitudeEqualOrLessThan, Cancel, False)
+					CheckParameterMagnitude(TXT_FL, "FL", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 1, magnitudeValueTypeEnum.magnitudeEqualOrLessThan, Cancel, False)
+					CheckParameterMagnitude(TXT_FD, "FD", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 1, magnitudeValueTypeEnum.magnitudeEqualOrLessThan, Cancel, False)
+					CheckParameterMagnitude(TXT_ID, "Valve Inner Diameter", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 1, magnitudeValueTypeEnum.magnitudeNoMaximum, Cancel, False)
 				Case 7
-					CheckParameterMagnitude(TXT_Loss, "Valve Kv", 0, magnitudeValueTypeEnum.magnitudeValueExclusive, 1, magnitudeValueTypeEnum.magnitudeValueNotUsed, Cancel, False)
-					CheckParameterMagnitude(TXT_xt, "Valve xt", 0, magnitudeValueTypeEnum.magnitudeValueExclusive, 1, magnitudeValueTypeEnum.magnitudeValueInclusive, Cancel, False)
-					CheckParameterMagnitude(TXT_FL, "FL", 0, magnitudeValueTypeEnum.magnitudeValueExclusive, 1, magnitudeValueTypeEnum.magnitudeValueInclusive, Cancel, False)
-					CheckParameterMagnitude(TXT_FD, "FD", 0, magnitudeValueTypeEnum.magnitudeValueExclusive, 1, magnitudeValueTypeEnum.magnitudeValueInclusive, Cancel, False)
-					CheckParameterMagnitude(TXT_ID, "Valve Inner Diameter", 0, magnitudeValueTypeEnum.magnitudeValueExclusive, 1, magnitudeValueTypeEnum.magnitudeValueNotUsed, Cancel, False)
+					CheckParameterMagnitude(TXT_Loss, "Valve Kv", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 1, magnitudeValueTypeEnum.magnitudeNoMaximum, Cancel, False)
+					CheckParameterMagnitude(TXT_xt, "Valve xt", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 1, magnitudeValueTypeEnum.magnitudeEqualOrLessThan, Cancel, False)
+					CheckParameterMagnitude(TXT_FL, "FL", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 1, magnitudeValueTypeEnum.magnitudeEqualOrLessThan, Cancel, False)
+					CheckParameterMagnitude(TXT_FD, "FD", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 1, magnitudeValueTypeEnum.magnitudeEqualOrLessThan, Cancel, False)
+					CheckParameterMagnitude(TXT_ID, "Valve Inner Diameter", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 1, magnitudeValueTypeEnum.magnitudeNoMaximum, Cancel, False)
 			End Select
 		End If
 		
-		CheckParameterMagnitude(TXT_DesignFactorJct, "Design Factor", 0, magnitudeValueTypeEnum.magnitudeValueExclusive, 0, magnitudeValueTypeEnum.magnitudeValueNotUsed, Cancel, False)
+		CheckParameterMagnitude(TXT_DesignFactorJct, "Design Factor", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, Cancel, False)
 		
 		CheckSpecWinPressure(TXT_InitialPressure, CMB_InitialPressureUnits, "Initial Pressure", Cancel, OPT_InitialPressure_Pressure.Checked)
 		CheckSpecWinTemperature(TXT_InitialTemperature, CMB_InitialTemperatureUnits, Cancel)
 		
 		If TXT_UserBaseArea.Enabled Then
-			CheckParameterMagnitude(TXT_UserBaseArea, "Base Area/Diameter", 0, magnitudeValueTypeEnum.magnitudeValueExclusive, 0, magnitudeValueTypeEnum.magnitudeValueNotUsed, Cancel, False)
+			CheckParameterMagnitude(TXT_UserBaseArea, "Base Area/Diameter", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, Cancel, False)
 		End If
 		
 		' Reset each validation pass. A result of -1 from CheckRawData means the data set was not

@@ -632,7 +632,7 @@ Partial Friend Class ReliefValveForm
             ' the loop does nothing.
             ReDim SaveDAIDs(NumSaveDAIDs)
             For i = 1 To NumSaveDAIDs
-                SaveDAIDs(i) = FormJctObj.DesignAlertID(i)
+                SaveDAIDs(i) = FormJctObj.DesignAlertSetID(i)
             Next i
             With COMPDATA.DesignAlertMgr
                 .FillDesignAlertCheckedList(LST_DesignAlerts, 23, True)
@@ -641,7 +641,7 @@ Partial Friend Class ReliefValveForm
                 For i = 1 To .NumDesignAlerts
                     If .DesignAlertVersion(i) >= 2 Then
                         'Only version 2 and later conditions are checked
-                        SelIndex = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, .DesignAlertID(i))
+                        SelIndex = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, .DesignAlertSetID(i))
                         ' IDs not found in the list are skipped.
                         If SelIndex >= 0 Then LST_DesignAlerts.SetItemChecked(SelIndex, True)
                     End If

@@ -322,10 +322,10 @@ Partial Friend Class ReliefValveForm
             Select Case EditCol
 
                 Case 1 'diameter
-                    CommonControls.CheckParameterMagnitude(TXT_Check, "Diameter", 0, GlobalMod.magnitudeValueTypeEnum.ZeroNotAllowed, 0, GlobalMod.magnitudeValueTypeEnum.BlankOK, Cancel, False)
+                    CommonControls.CheckParameterMagnitude(TXT_Check, "Diameter", 0, GlobalMod.magnitudeValueTypeEnum.magnitudeGreaterThan, 0, GlobalMod.magnitudeValueTypeEnum.magnitudeNoMaximum, Cancel, False)
 
                 Case 2
-                    CommonControls.CheckParameterMagnitude(TXT_Check, "Multiplier", 0, GlobalMod.magnitudeValueTypeEnum.ZeroNotAllowed, 0, GlobalMod.magnitudeValueTypeEnum.BlankOK, Cancel, False)
+                    CommonControls.CheckParameterMagnitude(TXT_Check, "Multiplier", 0, GlobalMod.magnitudeValueTypeEnum.magnitudeGreaterThan, 0, GlobalMod.magnitudeValueTypeEnum.magnitudeNoMaximum, Cancel, False)
 
                 Case 3
                     Select Case CommonControls.GetOption(FRM_LossModel)
@@ -333,7 +333,7 @@ Partial Friend Class ReliefValveForm
                             ' The header text in row 0 names the parameter in the message. Column
                             ' 3 is range checked only for loss models 0, 1 and 7, and other
                             ' columns have no range check.
-                            CommonControls.CheckParameterMagnitude(TXT_Check, Grid.get_TextMatrix(0, 3), 0, GlobalMod.magnitudeValueTypeEnum.ZeroNotAllowed, 0, GlobalMod.magnitudeValueTypeEnum.BlankOK, Cancel, False)
+                            CommonControls.CheckParameterMagnitude(TXT_Check, Grid.get_TextMatrix(0, 3), 0, GlobalMod.magnitudeValueTypeEnum.magnitudeGreaterThan, 0, GlobalMod.magnitudeValueTypeEnum.magnitudeNoMaximum, Cancel, False)
                     End Select
             End Select
 

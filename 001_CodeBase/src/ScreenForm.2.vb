@@ -642,7 +642,7 @@ Partial Friend Class ScreenForm
 				FormJctObj.RawDataFileName = "None"
         Dim TempDataSetChar As String
         Dim TempOffset As Integer
-        TempDataSetChar = CustomJctObj(CustomIndex)(1).BuildDataSetData(True)
+        TempDataSetChar = CustomJctObj(CustomIndex).RawDataSet(1).BuildDataSetData(True)
 				' Parsing starts at the first character of the text.
 				TempOffset = 1
 				TempRawDataObj.ParseDataSetData(TempDataSetChar, TempOffset, True)

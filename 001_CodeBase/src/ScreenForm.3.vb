@@ -297,20 +297,20 @@ Partial Friend Class ScreenForm
         ' header text in row 0 names the value in the message.
         Select Case eventArgs.Col
             Case 1
-                Call CommonControls.CheckParameterMagnitude(TXT_Check, "Diameter", 0!, magnitudeValueTypeEnum.GREATER_EQUAL, 0!, magnitudeValueTypeEnum.IGNORE_VALUE, BadMagnitude, False)
+                Call CommonControls.CheckParameterMagnitude(TXT_Check, "Diameter", 0!, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0!, magnitudeValueTypeEnum.magnitudeNoMaximum, BadMagnitude, False)
             Case 2, 4
-                Call CommonControls.CheckParameterMagnitude(TXT_Check, "Multiplier", 0!, magnitudeValueTypeEnum.GREATER_EQUAL, 0!, magnitudeValueTypeEnum.IGNORE_VALUE, BadMagnitude, False)
+                Call CommonControls.CheckParameterMagnitude(TXT_Check, "Multiplier", 0!, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0!, magnitudeValueTypeEnum.magnitudeNoMaximum, BadMagnitude, False)
             Case 3
                 ' Column 3 is range-checked only for loss model options 0 and 1. Other options
                 ' accept any number.
                 Select Case CommonControls.GetOption(FRM_LossModel, -1)
                     Case 0, 1 ' Energy Loss (ft-lbf/lb), Meters
-                        Call CommonControls.CheckParameterMagnitude(TXT_Check, SSgrid.TextMatrix(0, 3), 0!, magnitudeValueTypeEnum.GREATER_EQUAL, 0!, magnitudeValueTypeEnum.IGNORE_VALUE, BadMagnitude, False)
+                        Call CommonControls.CheckParameterMagnitude(TXT_Check, SSgrid.TextMatrix(0, 3), 0!, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0!, magnitudeValueTypeEnum.magnitudeNoMaximum, BadMagnitude, False)
 
                 End Select
 
             Case 5
-                Call CommonControls.CheckParameterMagnitude(TXT_Check, SSgrid.TextMatrix(0, 5), 0!, magnitudeValueTypeEnum.GREATER, 0!, magnitudeValueTypeEnum.IGNORE_VALUE, BadMagnitude, False)
+                Call CommonControls.CheckParameterMagnitude(TXT_Check, SSgrid.TextMatrix(0, 5), 0!, magnitudeValueTypeEnum.magnitudeGreaterThan, 0!, magnitudeValueTypeEnum.magnitudeNoMaximum, BadMagnitude, False)
 
         End Select
 

@@ -188,7 +188,7 @@ Partial Friend Class ScreenForm
             NumSaveDAIDs = .NumDesignAlerts
             ReDim SaveDAIDs(NumSaveDAIDs)
             For I = 1 To .NumDesignAlerts
-                SaveDAIDs(I) = .DesignAlert(I)
+                SaveDAIDs(I) = .DesignAlertSetID(I)
             Next I
             'UPGRADE_WARNING: Couldn't resolve default property of object LST_DesignAlerts. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
             DesignAlertMgr.FillDesignAlertCheckedList(LST_DesignAlerts, 1, False)
@@ -199,7 +199,7 @@ Partial Friend Class ScreenForm
                 If .DesignAlertVersion(I) >= 2 Then
                     'UPGRADE_WARNING: Couldn't resolve default property of object LST_DesignAlerts. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
                     'UPGRADE_WARNING: Couldn't resolve default property of object Find_ListBox_ItemData_ListIndex(). Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-                    J = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, .DesignAlert(I))
+                    J = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, .DesignAlertSetID(I))
                     If J >= 0 Then LST_DesignAlerts.SetItemChecked(J, True)
                 End If
             Next I

@@ -332,14 +332,14 @@ Friend Class SelectSpecialForm
                     Case subselectiontypeEnum.subselectionPipeID
                         Call SetRangeFieldsEnabled(True)
                         With CMB_Units
-                            Call LoadUnitsInCombo(CMB_Units, 10)
+                            Call LoadUnitsInControl(CMB_Units, 10)
                         End With
                         LBL_Comment.Text = "Chooses pipes within the diameter range specified in the From and To text boxes."
 
                     Case subselectiontypeEnum.subselectionPipeLength
                         Call SetRangeFieldsEnabled(True)
                         With CMB_Units
-                            Call LoadUnitsInCombo(CMB_Units, 0)
+                            Call LoadUnitsInControl(CMB_Units, 0)
                         End With
                         LBL_Comment.Text = "Chooses pipes within the length range specified in the From and To text boxes."
 
@@ -378,7 +378,7 @@ Friend Class SelectSpecialForm
                     If COMPDATA.PipeOutputParams(SelectVal) IsNot Nothing Then
                         If COMPDATA.PipeOutputParams(SelectVal).UsesUnits Then
                             With CMB_Units
-                                Call LoadUnitsInCombo(CMB_Units, COMPDATA.PipeOutputParams(SelectVal).UnitType)
+                                Call LoadUnitsInControl(CMB_Units, COMPDATA.PipeOutputParams(SelectVal).UnitType)
                             End With
                         Else
                             'Hide and disable default units combo
@@ -398,7 +398,7 @@ Friend Class SelectSpecialForm
                     Call SetRangeFieldsEnabled(True)
                     If COMPDATA.JctOutputParams(SelectVal).UsesUnits Then
                         With CMB_Units
-                            Call LoadUnitsInCombo(CMB_Units, COMPDATA.JctOutputParams(SelectVal).UnitType)
+                            Call LoadUnitsInControl(CMB_Units, COMPDATA.JctOutputParams(SelectVal).UnitType)
                         End With
                     Else
                         'Hide and disable default units combo

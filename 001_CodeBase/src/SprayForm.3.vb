@@ -123,7 +123,7 @@ Partial Friend Class SprayForm
             ' from a file.
             TempRawDataObj = New CRawDataSet
             FormJctObj.RawDataFileName = "None"
-            Dim RawDataString As String = COMPDATA.CustomJctObj(CustomIndex)(1).BuildDataSetData()
+            Dim RawDataString As String = COMPDATA.CustomJctObj(CustomIndex).RawDataSet(1).BuildDataSetData()
             TempRawDataObj.ParseDataSetData(RawDataString, 1)
             TempRawDataObj.RefKey = "None"
         End If

@@ -407,7 +407,7 @@ Partial Friend Class SprayForm
             ' has one element.
             ReDim SaveDAIDs(NumSaveDAIDs)
             For i = 1 To .NumDesignAlerts
-                SaveDAIDs(i) = .DesignAlertID(i)
+                SaveDAIDs(i) = .DesignAlertSetID(i)
             Next i
 
             Call DesignAlertMgr.FillDesignAlertCheckedList(LST_DesignAlerts, 1, False)
@@ -417,7 +417,7 @@ Partial Friend Class SprayForm
                 If .DesignAlertVersion(i) >= 2 Then
                     ' Here ID holds a list index, not an alert ID. It is negative when the alert
                     ' is not in the list.
-                    ID = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, .DesignAlertID(i))
+                    ID = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, .DesignAlertSetID(i))
                     If ID >= 0 Then LST_DesignAlerts.SetItemChecked(ID, True)
                 End If
             Next i

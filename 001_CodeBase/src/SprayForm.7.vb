@@ -286,7 +286,7 @@ ErrorHandler:
         If CurrentJctIndex > 0 Then
             With JctObj(CurrentJctIndex)
                 For i = 1 To .NumDesignAlerts
-                    iIndex = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, .DesignAlerts(i))
+                    iIndex = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, .DesignAlertSetID(i))
                     If iIndex >= 0 Then LST_DesignAlerts.SetItemChecked(iIndex, True)
                 Next i
             End With

@@ -6,8 +6,6 @@ Imports VB = Microsoft.VisualBasic
 Partial Friend Class TankForm
 	Inherits System.Windows.Forms.Form
 
-	Public Property FormUsage() As GlobalMod.specwinUsageEnum
-
 
 	Private Sub TankForm_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
 		Dim KeyCode As Integer = eventArgs.KeyCode

@@ -271,9 +271,9 @@ Partial Friend Class TankForm
 				Select Case ColNum
 					Case 0
 						'Change the number of rows in the grid control
-						ResetMaxGridRowsOnDataLoad(GRD_TransientData_FirstTransient, FormJctObj.JTank.Item(ColNum).NumDataPoints, 1)
+						ResetMaxGridRowsOnDataLoad(GRD_TransientData_FirstTransient, FormJctObj.JTank.TransientData(ColNum).NumDataPoints, 1)
 						'Fill up the grid with X, Y and YMax values
-						With FormJctObj.JTank.Item(ColNum)
+						With FormJctObj.JTank.TransientData(ColNum)
 							For RowNum = 1 To .NumDataPoints
 								'Fill up the X grid column
 								If ParameterData.PreferredUnits(24) = .XUnits Then
@@ -292,9 +292,9 @@ Partial Friend Class TankForm
 						SetCheckBox(CHK_RepeatTransient_FirstTransient, FormJctObj.JTank.RepeatTransient(ColNum))
 					Case 1
 						'Change the number of rows in the grid control
-						ResetMaxGridRowsOnDataLoad(GRD_TransientData_SecondTransient, FormJctObj.JTank.Item(ColNum).NumDataPoints, 1)
+						ResetMaxGridRowsOnDataLoad(GRD_TransientData_SecondTransient, FormJctObj.JTank.TransientData(ColNum).NumDataPoints, 1)
 						'Fill up the grid with X, Y and YMax values
-						With FormJctObj.JTank.Item(ColNum)
+						With FormJctObj.JTank.TransientData(ColNum)
 							For RowNum = 1 To .NumDataPoints
 								'Fill up the X grid column
 								If ParameterData.PreferredUnits(24) = .XUnits Then
@@ -416,7 +416,7 @@ Partial Friend Class TankForm
 			ReDim SaveDAIDs(NumSaveDAIDs)
 
 			For Point = 1 To .NumDesignAlerts
-				SaveDAIDs(Point) = CInt(.DesignAlertCheckedList(Point))
+				SaveDAIDs(Point) = CInt(.DesignAlertSetID(Point))
 			Next Point
 
 
@@ -428,7 +428,7 @@ Partial Friend Class TankForm
 				' Only alerts of version 2 or later are re-checked in the list. All alerts are
 				' still recorded in SaveDAIDs above.
 				If .DesignAlertVersion(Point) >= 2 Then
-					PipeIndex = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, CInt(.DesignAlertCheckedList(Point)))
+					PipeIndex = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, CInt(.DesignAlertSetID(Point)))
 					If PipeIndex >= 0 Then
 						LST_DesignAlerts.SetItemChecked(PipeIndex, True)
 					End If

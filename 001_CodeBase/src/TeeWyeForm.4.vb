@@ -140,7 +140,7 @@ Partial Friend Class TeeWyeForm
 			NumSaveDAIDs = .NumDesignAlerts
 			ReDim SaveDAIDs(NumSaveDAIDs)
 			For i = 1 To .NumDesignAlerts
-				SaveDAIDs(i) = .GetDAID(i)
+				SaveDAIDs(i) = .DesignAlertSetID(i)
 			Next 
 			
 			COMPDATA.DesignAlertMgr.FillDesignAlertCheckedList(LST_DesignAlerts, 1, False)
@@ -149,7 +149,7 @@ Partial Friend Class TeeWyeForm
 				' clears all alerts and re-adds only checked items as version 2, so saving keeps
 				' only what is checked here.
 				If .DesignAlertVersion(i) >= 2 Then
-					ComboIndex = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, .GetDAID(i))
+					ComboIndex = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, .DesignAlertSetID(i))
 					If ComboIndex >= 0 Then
 						Call LST_DesignAlerts.SetItemChecked(ComboIndex, True)
 					End If

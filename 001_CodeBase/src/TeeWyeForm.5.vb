@@ -115,7 +115,7 @@ Partial Friend Class TeeWyeForm
             For I = 1 To JctObj(CurrentJctIndex).NumDesignAlerts
                 ' A negative result means that alert ID is not in the refilled list, and it is
                 ' skipped.
-                ThisFittingNum = CommonControls.Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, JctObj(CurrentJctIndex).DesignAlertIDNum(I))
+                ThisFittingNum = CommonControls.Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, JctObj(CurrentJctIndex).DesignAlertSetID(I))
                 ' SetItemChecked raises ItemCheck, so each restored alert is also recorded on the
                 ' junction again.
                 If ThisFittingNum >= 0 Then LST_DesignAlerts.SetItemChecked(ThisFittingNum, True)

@@ -529,15 +529,15 @@ Partial Friend Class ValveForm
             NumSaveDAIDs = .NumDesignAlerts
             ReDim SaveDAIDs(NumSaveDAIDs)       '6/15/07-bug when closing ValveData form
             For I = 1 To .NumDesignAlerts
-                SaveDAIDs(I) = .GetDAID(I)
+                SaveDAIDs(I) = .DesignAlertSetID(I)
             Next I
             ' The checked list is refilled before any IDs are looked up in it.
             DesignAlertMgr.FillDesignAlertCheckedList(LST_DesignAlerts, 23, True)
             For I = 1 To .NumDesignAlerts
                 ' Only alerts of version 2 and up are checked. JunctionIndex is reused here as a
                 ' list position.
-                If .GetDesignAlertVersion(I) >= 2 Then
-                    JunctionIndex = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, .GetDAID(I))
+                If .DesignAlertVersion(I) >= 2 Then
+                    JunctionIndex = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, .DesignAlertSetID(I))
                     If JunctionIndex >= 0 Then
                         LST_DesignAlerts.SetItemChecked(JunctionIndex, True)
                     End If

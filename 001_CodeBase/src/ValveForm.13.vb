@@ -254,9 +254,9 @@ ErrHand:
                 TXT_Check.Text = .EditText
                 Select Case .Col
                     Case 1
-                        Call CheckParameterMagnitude(TXT_Check, "Diameter", 0, magnitudeValueTypeEnum.Great_Than, 0, magnitudeValueTypeEnum.Less_Than_Equal, Cancel)
+                        Call CheckParameterMagnitude(TXT_Check, "Diameter", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeEqualOrLessThan, Cancel)
                     Case 2, 4, 6, 8
-                        Call CheckParameterMagnitude(TXT_Check, "Multiplier", 0, magnitudeValueTypeEnum.Great_Than, 0, magnitudeValueTypeEnum.Less_Than_Equal, Cancel)
+                        Call CheckParameterMagnitude(TXT_Check, "Multiplier", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeEqualOrLessThan, Cancel)
                     ' Column 3 is range-checked only under loss models 0, 1 and 7; under other
                     ' models any number is accepted. Row 0 header text names the value in the
                     ' message.
@@ -267,20 +267,20 @@ ErrHand:
                         '-----------------------------------------------
                         Select Case GetOption(FRM_LossModel)
                             Case 0, 1, 7
-                                Call CheckParameterMagnitude(TXT_Check, .TextMatrix(0, 3), 0, magnitudeValueTypeEnum.Great_Than, 0, magnitudeValueTypeEnum.Less_Than_Equal, Cancel)
+                                Call CheckParameterMagnitude(TXT_Check, .TextMatrix(0, 3), 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeEqualOrLessThan, Cancel)
                         End Select
                     Case 5   '"Xt"
                         '-----------------------------------------------
                         'CONSTANT Cv LOSS MODEL
                         '   WHERE THIS DATA IS USED!
                         '-----------------------------------------------
-                        Call CheckParameterMagnitude(TXT_Check, .TextMatrix(0, 5), 0, magnitudeValueTypeEnum.Great_Than_Equal, 0, magnitudeValueTypeEnum.Less_Than_Equal, Cancel)
+                        Call CheckParameterMagnitude(TXT_Check, .TextMatrix(0, 5), 0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0, magnitudeValueTypeEnum.magnitudeEqualOrLessThan, Cancel)
                     ' Cfg must lie in [0, 1) and FL in [0, 1]. The diameter and multipliers must
                     ' be above 0, and Xt at least 0.
                     Case 7   '"Cfg"
-                        Call CheckParameterMagnitude(TXT_Check, .TextMatrix(0, 7), 0, magnitudeValueTypeEnum.Great_Than_Equal, 1, magnitudeValueTypeEnum.Less_Than, Cancel)
+                        Call CheckParameterMagnitude(TXT_Check, .TextMatrix(0, 7), 0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 1, magnitudeValueTypeEnum.magnitudeLessThan, Cancel)
                     Case 9  'FL
-                        Call CheckParameterMagnitude(TXT_Check, .TextMatrix(0, 9), 0, magnitudeValueTypeEnum.Great_Than_Equal, 1, magnitudeValueTypeEnum.Less_Than_Equal, Cancel)
+                        Call CheckParameterMagnitude(TXT_Check, .TextMatrix(0, 9), 0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 1, magnitudeValueTypeEnum.magnitudeEqualOrLessThan, Cancel)
                     Case Else
                 End Select
 

@@ -583,7 +583,7 @@ Partial Friend Class ValveForm
         ' longer in the list return a negative index and are skipped.
         If (CurrentJctIndex > 0) Then
             For i = 1 To JctObj(CurrentJctIndex).NumDesignAlerts
-                iListIndex = CommonControls.Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, JctObj(CurrentJctIndex).DesignAlert(i))
+                iListIndex = CommonControls.Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, JctObj(CurrentJctIndex).DesignAlertSetID(i))
                 If (iListIndex >= 0) Then LST_DesignAlerts.SetItemChecked(iListIndex, True)
             Next
         End If

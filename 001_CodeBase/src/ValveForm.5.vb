@@ -680,7 +680,7 @@ Partial Class ValveForm
                 ' reference key are both set to "None".
                 FormJctObj.RawDataFileName = "None"
                 'This handles DataSetData only
-                strDataSetData = COMPDATA.CustomJctObj(CustomIndex)(1).BuildDataSetData(True)
+                strDataSetData = COMPDATA.CustomJctObj(CustomIndex).RawDataSet(1).BuildDataSetData(True)
                 ' Parsing starts at the first character of the built string.
                 StartPosition = 1
                 TempRawDataObj.ParseDataSetData(strDataSetData, StartPosition, True)

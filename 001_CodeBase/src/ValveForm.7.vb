@@ -8,7 +8,6 @@ Partial Friend Class ValveForm
     Implements JUNCTION.iSpecWinCurveData
     Implements JUNCTION.iCommonJunctionTransientform
     Implements JUNCTION.iSpecWinOptimization
-    Public Property FormUsage As specwinUsageEnum
 
     Private Sub GRD_PctOpen_ValidateEdit(ByVal eventSender As System.Object, ByVal eventArgs As C1.Win.C1FlexGrid.ValidateEditEventArgs) Handles GRD_PctOpen.ValidateEdit
         Dim CancelFlag As Boolean
@@ -33,13 +32,13 @@ Partial Friend Class ValveForm
                 ' column 4 above 0 and up to 1. Column 0 holds row numbers and is never edited.
                 Select Case eventArgs.Col
                     Case 1
-                        Call CommonControls.CheckParameterMagnitude(Me.TXT_CheckOpenPct, "Open Percentage", 0.0#, magnitudeValueTypeEnum.magValueGreaterOrEqual, 100.0#, magnitudeValueTypeEnum.magValueLessOrEqual, CancelFlag, False)
+                        Call CommonControls.CheckParameterMagnitude(Me.TXT_CheckOpenPct, "Open Percentage", 0.0#, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 100.0#, magnitudeValueTypeEnum.magnitudeEqualOrLessThan, CancelFlag, False)
                     Case 2
-                        Call CommonControls.CheckParameterMagnitude(Me.TXT_CheckOpenPct, "Cv", 0.0#, magnitudeValueTypeEnum.magValueGreaterOrEqual, 0.0#, magnitudeValueTypeEnum.magValueNoLimit, CancelFlag, False)
+                        Call CommonControls.CheckParameterMagnitude(Me.TXT_CheckOpenPct, "Cv", 0.0#, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0.0#, magnitudeValueTypeEnum.magnitudeNoMaximum, CancelFlag, False)
                     Case 3
-                        Call CommonControls.CheckParameterMagnitude(Me.TXT_CheckOpenPct, "Flow Area", 0.0#, magnitudeValueTypeEnum.magValueGreaterOrEqual, 0.0#, magnitudeValueTypeEnum.magValueNoLimit, CancelFlag, False)
+                        Call CommonControls.CheckParameterMagnitude(Me.TXT_CheckOpenPct, "Flow Area", 0.0#, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0.0#, magnitudeValueTypeEnum.magnitudeNoMaximum, CancelFlag, False)
                     Case 4
-                        Call CommonControls.CheckParameterMagnitude(Me.TXT_CheckOpenPct, "Xt", 0.0#, magnitudeValueTypeEnum.magValueGreaterThan, 1.0#, magnitudeValueTypeEnum.magValueLessOrEqual, CancelFlag, False)
+                        Call CommonControls.CheckParameterMagnitude(Me.TXT_CheckOpenPct, "Xt", 0.0#, magnitudeValueTypeEnum.magnitudeGreaterThan, 1.0#, magnitudeValueTypeEnum.magnitudeEqualOrLessThan, CancelFlag, False)
                 End Select
 
                 If CancelFlag Then

@@ -29,7 +29,7 @@ Partial Friend Class ValveForm
 			End If
 		End If
 
-        CheckParameterMagnitude(TXT_RestrictedArea, "CdA", 0, magnitudeValueTypeEnum.valueGreaterThan, 0, magnitudeValueTypeEnum.valueNoLimit, bError, False)
+        CheckParameterMagnitude(TXT_RestrictedArea, "CdA", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, bError, False)
 
         CheckSpecWinPressure(TXT_InitialPressure, CMB_InitialPressureUnits, "Initial Pressure", bError, OPT_InitialPressure_Pressure.Checked)
         CheckSpecWinTemperature(TXT_InitialTemperature, CMB_InitialTemperatureUnits, bError)
@@ -40,19 +40,19 @@ Partial Friend Class ValveForm
         Select Case GetOption(FRM_LossModel, -1)
             Case specwinSecondaryLossModelEnum.specwinSecondaryLossModelDarby
                 If GetOption(FRM_ValveSource, -1) = specwinValveSourceEnum.specwinValveSourceTable Then
-                    CheckParameterMagnitude(TXT_Loss, "K1", 0, magnitudeValueTypeEnum.valueEQGreaterThan, 0, magnitudeValueTypeEnum.valueNoLimit, bError, False)
-                    CheckParameterMagnitude(TXT_Loss, "Ki", 0, magnitudeValueTypeEnum.valueEQGreaterThan, 0, magnitudeValueTypeEnum.valueNoLimit, bError, False)
-                    CheckParameterMagnitude(TXT_Loss, "Kd", 0, magnitudeValueTypeEnum.valueEQGreaterThan, 0, magnitudeValueTypeEnum.valueNoLimit, bError, False)
+                    CheckParameterMagnitude(TXT_Loss, "K1", 0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, bError, False)
+                    CheckParameterMagnitude(TXT_Loss, "Ki", 0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, bError, False)
+                    CheckParameterMagnitude(TXT_Loss, "Kd", 0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, bError, False)
                 Else
-                    CheckParameterMagnitude(TXT_Loss, "Loss Factor", 0, magnitudeValueTypeEnum.valueEQGreaterThan, 0, magnitudeValueTypeEnum.valueNoLimit, bError, False)
+                    CheckParameterMagnitude(TXT_Loss, "Loss Factor", 0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, bError, False)
                 End If
             Case specwinSecondaryLossModelEnum.specwinSecondaryLossModelEquivLength
-                CheckParameterMagnitude(TXT_Loss, "Equivalent Length", 0, magnitudeValueTypeEnum.valueEQGreaterThan, 0, magnitudeValueTypeEnum.valueNoLimit, bError, False)
+                CheckParameterMagnitude(TXT_Loss, "Equivalent Length", 0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, bError, False)
             Case specwinSecondaryLossModelEnum.specwinSecondaryLossModelCv, specwinSecondaryLossModelEnum.specwinSecondaryLossModelKv
                 If OPT_FromOpenPctTable.Checked Then
                     ' Percent open is checked against limits of 0 and 100. The table path replaces
                     ' the Cv/Kv and Xt checks, but FL, FD and diameter are still checked.
-                    CheckParameterMagnitude(TXT_PctOpen, "Percent Open", 0, magnitudeValueTypeEnum.valueGreaterThan, 100, magnitudeValueTypeEnum.valueEQGreaterThan, bError, False)
+                    CheckParameterMagnitude(TXT_PctOpen, "Percent Open", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 100, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, bError, False)
                     ' A negative result means the Percent Open table has no 100% open point.
                     ' CloseFormFlag is cleared so the dialog stays open, and the user is sent to
                     ' tab 1, where that table is.
@@ -64,18 +64,18 @@ Partial Friend Class ValveForm
                     End If
                 Else
                     If GetOption(FRM_LossModel, -1) = specwinSecondaryLossModelEnum.specwinSecondaryLossModelCv Then
-                        CheckParameterMagnitude(TXT_Loss, "Valve Cv", 0, magnitudeValueTypeEnum.valueGreaterThan, 1, magnitudeValueTypeEnum.valueNoLimit, bError, False)
+                        CheckParameterMagnitude(TXT_Loss, "Valve Cv", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 1, magnitudeValueTypeEnum.magnitudeNoMaximum, bError, False)
                     Else
-                        CheckParameterMagnitude(TXT_Loss, "Valve Kv", 0, magnitudeValueTypeEnum.valueGreaterThan, 1, magnitudeValueTypeEnum.valueNoLimit, bError, False)
+                        CheckParameterMagnitude(TXT_Loss, "Valve Kv", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 1, magnitudeValueTypeEnum.magnitudeNoMaximum, bError, False)
                     End If
-                    CheckParameterMagnitude(TXT_xt, "Valve Xt", 0, magnitudeValueTypeEnum.valueGreaterThan, 1, magnitudeValueTypeEnum.valueEQGreaterThan, bError, False)
+                    CheckParameterMagnitude(TXT_xt, "Valve Xt", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 1, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, bError, False)
                 End If
-                CheckParameterMagnitude(TXT_FL, "FL", 0, magnitudeValueTypeEnum.valueGreaterThan, 1, magnitudeValueTypeEnum.valueEQGreaterThan, bError, False)
-                CheckParameterMagnitude(TXT_FD, "FD", 0, magnitudeValueTypeEnum.valueGreaterThan, 1, magnitudeValueTypeEnum.valueEQGreaterThan, bError, False)
-                CheckParameterMagnitude(TXT_ID, "Valve Inner Diameter", 0, magnitudeValueTypeEnum.valueGreaterThan, 1, magnitudeValueTypeEnum.valueNoLimit, bError, False)
+                CheckParameterMagnitude(TXT_FL, "FL", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 1, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, bError, False)
+                CheckParameterMagnitude(TXT_FD, "FD", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 1, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, bError, False)
+                CheckParameterMagnitude(TXT_ID, "Valve Inner Diameter", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 1, magnitudeValueTypeEnum.magnitudeNoMaximum, bError, False)
         End Select
-        CheckParameterMagnitude(TXT_DesignFactorJct, "Design Factor", 0, magnitudeValueTypeEnum.valueGreaterThan, 0, magnitudeValueTypeEnum.valueNoLimit, bError, False)
-        If TXT_UserBaseArea.Enabled Then CheckParameterMagnitude(TXT_UserBaseArea, "Base Area/Diameter", 0, magnitudeValueTypeEnum.valueGreaterThan, 0, magnitudeValueTypeEnum.valueNoLimit, bError, False)
+        CheckParameterMagnitude(TXT_DesignFactorJct, "Design Factor", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, bError, False)
+        If TXT_UserBaseArea.Enabled Then CheckParameterMagnitude(TXT_UserBaseArea, "Base Area/Diameter", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, bError, False)
 
         ' Check for empty raw data sets
         TempRawDataOverwrite = 0

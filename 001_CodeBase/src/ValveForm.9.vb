@@ -13,7 +13,7 @@ Partial Friend Class ValveForm
         Load_Area_Units(CMB_RestrictedAreaUnits)
         Load_Temperature_Units(CMB_InitialTemperatureUnits)
         Load_Diameter_Units(CMB_MultiplierDiameterUnits)
-        Call LoadUnitsInCombo(CMB_FlowAreaUnits, 1)
+        Call LoadUnitsInControl(CMB_FlowAreaUnits, 1)
 
         ' Inner diameter uses the same unit list as diameter.
         Call Load_Diameter_Units(CMB_IDUnits)

@@ -194,7 +194,7 @@ Partial Friend Class VenturiForm
 
                 FormJctObj.RawDataFileName = "None"
 
-                RawDataz = CustomJctObj(CustomIndex)(1).BuildDataSetData()
+                RawDataz = CustomJctObj(CustomIndex).RawDataSet(1).BuildDataSetData()
                 RawDataIndex = 1
                 TempRawDataObj.ParseDataSetData(RawDataz, RawDataIndex)
                 TempRawDataObj.RefKey = "None"

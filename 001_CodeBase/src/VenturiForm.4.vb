@@ -658,13 +658,13 @@ ErrHandler:
 			' element.
 			ReDim SaveDAIDs(NumSaveDAIDs)
 			For i = 1 To .NumDesignAlerts
-				SaveDAIDs(i) = .DesignAlertID(i)
+				SaveDAIDs(i) = .DesignAlertSetID(i)
 			Next 
 			Call DesignAlertMgr.FillDesignAlertCheckedList(LST_DesignAlerts, 1, False)
 			For i = 1 To .NumDesignAlerts
 				' Only alerts of version 2 or higher are shown checked.
 				If .DesignAlertVersion(i) >= 2 Then
-					lr = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, .DesignAlertID(i))
+					lr = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, .DesignAlertSetID(i))
 					If lr >= 0 Then
 						LST_DesignAlerts.SetItemChecked(lr, True)
 					End If

@@ -344,7 +344,7 @@ Partial Friend Class VenturiForm
 
             With JctObj(CurrentJctIndex)
                 For i = 1 To .NumDesignAlerts
-                    i_index = CommonControls.Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, .DesignAlert(i))
+                    i_index = CommonControls.Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, .DesignAlertSetID(i))
                     ' An alert the junction holds but the refilled list lacks is skipped rather
                     ' than raising an error.
                     If i_index >= 0 Then

@@ -404,9 +404,9 @@ Partial Friend Class VisualOptionsForm
             InOutType = VisualOutput.CurrentVRImage
         Else
             If OutputData.IsThereOutput = True Then
-                InOutType = VRModeEnum.VRModeOutput
+                InOutType = VRModeEnum.ModeSteadyOutput
             Else
-                InOutType = VRModeEnum.VRModeInput
+                InOutType = VRModeEnum.ModeInput
             End If
         End If
 
@@ -414,21 +414,21 @@ Partial Friend Class VisualOptionsForm
         OPT_InputOutput_Output.Enabled = OutputData.IsThereOutput
 
         Select Case InOutType
-            Case VRModeEnum.VRModeInput
+            Case VRModeEnum.ModeInput
                 OPT_InputOutput_Input.Checked = True
-            Case VRModeEnum.VRModeOutput
+            Case VRModeEnum.ModeSteadyOutput
                 OPT_InputOutput_Output.Checked = True
-            Case VRModeEnum.VrModeTransient
+            Case VRModeEnum.ModeTransientOutput
                 OPT_InputOutput_TransientOutput.Checked = True
         End Select
 
 
         Select Case InOutType
-            Case VRModeEnum.VRModeInput
+            Case VRModeEnum.ModeInput
                 OPT_InputOutput_Input.Checked = True
-            Case VRModeEnum.VRModeOutput
+            Case VRModeEnum.ModeSteadyOutput
                 OPT_InputOutput_Output.Checked = True
-            Case VRModeEnum.VrModeTransient
+            Case VRModeEnum.ModeTransientOutput
                 OPT_InputOutput_TransientOutput.Checked = True
         End Select
 
@@ -563,7 +563,7 @@ Partial Friend Class VisualOptionsForm
         LST_PipeResults.BindStart()
         ' Input mode lists only input-type parameters. DisplayStatus below 0 hides a parameter
         ' in every mode.
-        If InOutType = VRModeEnum.VRModeInput Then
+        If InOutType = VRModeEnum.ModeInput Then
             For Temp = 1 To LastPipeOutputParam
                 With PipeOutputParams(Temp)
                     If .DisplayStatus >= 0 And .InputType Then
@@ -622,7 +622,7 @@ Partial Friend Class VisualOptionsForm
 
         LST_JctResults.Visible = False
         LST_JctResults.BindStart()
-        If InOutType = VRModeEnum.VRModeInput Then
+        If InOutType = VRModeEnum.ModeInput Then
             For Temp = 1 To LastJctOutputParam
                 With JctOutputParams(Temp)
                     If .DisplayStatus >= 0 And .InputType Then

@@ -233,7 +233,7 @@ ERROR_Renamed:
         Dim ScenarioJctArray() As Boolean
         Dim ErrMessage As String
         Dim SaveCenter As PointF
-        Dim SelBounds As RectangleF
+        Dim SelBounds As RENVEVIABounds
         Dim GoAnnotationLine As PointF
         Dim XOffset As Single
         Dim SelBoundsAll As RENVEVIABounds
@@ -342,7 +342,7 @@ ERROR_Renamed:
                 SetRawDataReferences(MaxJctIndex)
                 ' Raw data references are re-registered only when more than one scenario exists
                 ' and the junction has a raw data file or is a pump station.
-                If (Not EmptyString(JctObj(MaxJctIndex).RawDataFileName) Or JctObj(MaxJctIndex).JctType = eJctTypes.PumpStation) And COMPDATA.ScenarioMgr.NumScenarios > 1 Then
+                If (Not EmptyString(JctObj(MaxJctIndex).RawDataFileName) Or JctObj(MaxJctIndex).JctType = JunctionTypeEnum.PUMP) And COMPDATA.ScenarioMgr.NumScenarios > 1 Then
                     'Create the scenario junction array
                     ReDim ScenarioJctArray(COMPDATA.ScenarioMgr.NumParentJcts)
                     With COMPDATA.ScenarioMgr
@@ -351,7 +351,7 @@ ERROR_Renamed:
 
                     OldJctLabel = "None"
                     'Change raw data file in RawDataManagers
-                    If JctObj(MaxJctIndex).JctType = eJctTypes.PumpStation Then
+                    If JctObj(MaxJctIndex).JctType = JunctionTypeEnum.PUMP Then
                         With JctObj(MaxJctIndex).JPump
                             For r = 1 To .NumConfigs()
                                 If Not EmptyString(.PumpConfig(r).RawDataFileName) Then

@@ -117,7 +117,7 @@ Partial Module WORKMOD
                 ' Raw data references are re-registered only when more than one scenario exists
                 ' and the junction is a pump or has a raw data file other than "None".
                 If (JctObj(i).RawDataFileName <> "None" _
-                            Or JctObj(i).JctType = CompArrowLib.DefineElements.JunctionEnum.JctTypePUMP) _
+                            Or JctObj(i).JctType = JunctionTypeEnum.PUMP) _
                              And ScenarioMgr.NumScenarios > 1 Then
                     ' This is a fresh all-False settings array, one entry per parent junction,
                     ' passed to UpdateScenarioJct for the new junction.
@@ -128,7 +128,7 @@ Partial Module WORKMOD
 
                     With JctObj(i)
                         rawstring = "None"
-                        If .JctType = CompArrowLib.DefineElements.JunctionEnum.JctTypePUMP Then
+                        If .JctType = JunctionTypeEnum.PUMP Then
                             pPump = .JPump
                             Dim JctObjs() As CJctCommon
                             JctObjs = JctObj ' Workaround for  https://connect.microsoft.com/VisualStudio/feedback/details/299734/investigate-support-option-base-1-10-misrepresents-behavior-of-redim-preserve-array

@@ -178,7 +178,7 @@ Partial Module WORKMOD
 
     Sub DrawArrow_DEAD(ByRef X1 As Single, ByRef Y1 As Single, _
                  ByRef X2 As Single, ByRef Y2 As Single, _
-                 ByVal g As Graphics, ByRef ArrowSize As Single)
+                 ByVal g As System.Drawing.Graphics, ByRef ArrowSize As Single)
 
 
     End Sub

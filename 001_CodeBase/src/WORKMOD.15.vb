@@ -183,8 +183,8 @@ Partial Module WORKMOD
                 For Vertex = 1 To .NumVerticies
                     If Vertex <> VertexToCheck Then
 
-                        If (.get_Xwksp(VertexToCheck) = .get_Xwksp(Vertex)) And _
-                            (.get_Ywksp(VertexToCheck) = .get_Ywksp(Vertex)) Then
+                        If (.Xwksp(VertexToCheck) = .Xwksp(Vertex)) And _
+                            (.Ywksp(VertexToCheck) = .Ywksp(Vertex)) Then
                             FoundDuplicate = True
                             If RemoveVertices Then
                                 .RemoveVertex(VertexToCheck)

@@ -70,8 +70,8 @@ Partial Module WORKMOD
         ' Grid snapping is off while coordinates change. Both the normal exit and GetOutNow put
         ' the saved value back, and any new exit path must do the same or snapping stays off for
         ' the user.
-        Dim _SnapToGrid As Boolean = COMPDATA.WorkspacePref.SnapToGrid()
-        COMPDATA.WorkspacePref.SnapToGrid() = 0
+        Dim _SnapToGrid As Boolean = COMPDATA.WorkspacePref.SnapToGrid
+        COMPDATA.WorkspacePref.SnapToGrid = 0
 
         ' The normal exit restores this saved cursor; the GetOutNow path sets the default cursor
         ' instead.
@@ -163,7 +163,7 @@ Partial Module WORKMOD
         'Apply annotation changes
         For ControlLoop = 1 To NumberSelectedAnnotations
             AnnotationIndex = SelectAnnotationArray(ControlLoop)
-            CrtAnnotation = AnnotationMgr.Item(AnnotationIndex)
+            CrtAnnotation = AnnotationMgr.Annotation(AnnotationIndex)
             DeltaX = Avg_S(CrtAnnotation.X1, CrtAnnotation.X2) - RotateCenterX
             DeltaY = Avg_S(CrtAnnotation.Y1, CrtAnnotation.Y2) - RotateCenterY
 
@@ -252,7 +252,7 @@ Partial Module WORKMOD
             'Annotation
             For ControlLoop = 1 To NumberSelectedAnnotations
                 AnnotationIndex = SelectAnnotationArray(ControlLoop)
-                CrtAnnotation = AnnotationMgr.Item(AnnotationIndex)
+                CrtAnnotation = AnnotationMgr.Annotation(AnnotationIndex)
                 'X distance
                 CrtAnnotation.X1 = CrtAnnotation.X1 + MaxCornerLeft - MaxCornerRight
                 CrtAnnotation.X2 = CrtAnnotation.X2 + MaxCornerLeft - MaxCornerRight
@@ -273,8 +273,8 @@ Partial Module WORKMOD
         ' The setting is put back before the test on the next line, so a full snap runs only if
         ' the user had snapping on. It runs after the rotation and the shift, so it works on the
         ' final positions.
-        COMPDATA.WorkspacePref.SnapToGrid() = _SnapToGrid
-        If COMPDATA.WorkspacePref.SnapToGrid() Then SnapAllPipeAndJunctions(False, True)
+        COMPDATA.WorkspacePref.SnapToGrid = _SnapToGrid
+        If COMPDATA.WorkspacePref.SnapToGrid Then SnapAllPipeAndJunctions(False, True)
 
         ' Junctions go to the rotate-right or rotate-left menu action that matches Direction, and
         ' only when at least one junction is selected.
@@ -300,7 +300,7 @@ Partial Module WORKMOD
         Exit Sub
 GetOutNow:
         BoundaryText = ""
-        COMPDATA.WorkspacePref.SnapToGrid() = _SnapToGrid
+        COMPDATA.WorkspacePref.SnapToGrid = _SnapToGrid
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
 
     End Sub
@@ -390,19 +390,19 @@ GetOutNow:
     End Sub
     Public Sub SetShowGrid(ByVal State As Boolean, Optional ByRef UpdateWorkspaceFlag As Boolean = True)
         ' Sets the current showgrid mode to status parameter
-        WorkspacePref.ShowGrid() = State
+        WorkspacePref.ShowGrid = State
         FORMWorkspace.DiagramWS.Grid.Visible = True  'The grid is always visible.  We use line style to sace off
         FORMWorkspace.DiagramWS.RENVEVIAGridLineColor = WorkspacePref.GridColor
         If State Then
             ' -1 marks a style that was never set. It becomes 0 and the line style, so later calls
             ' take the Else branch.
-            If WorkspacePref.GridLineStyle() = -1 Then     'On first load we need to set a default
-                WorkspacePref.GridLineStyle() = 0
+            If WorkspacePref.GridLineStyle = -1 Then     'On first load we need to set a default
+                WorkspacePref.GridLineStyle = 0
                 FORMWorkspace.DiagramWS.GridStyle = GoViewGridStyle.Line
             Else
                 ' The stored integer is assigned straight to the GoDiagram style enum, which
                 ' Option Strict Off allows.
-                FORMWorkspace.DiagramWS.GridStyle = WorkspacePref.GridLineStyle()
+                FORMWorkspace.DiagramWS.GridStyle = WorkspacePref.GridLineStyle
             End If
         Else
             FORMWorkspace.DiagramWS.GridStyle = GoViewGridStyle.None 'We turn the whole thing off.
@@ -496,7 +496,7 @@ GetOutNow:
                 ' image itself.
                 Case TypeOf E.Current Is AFTDiagramImage
                     'An image is always a junction
-                    If COMPDATA.WorkspacePref.SnapToGrid() <> 0 Then 'Snap it if we are doing the grid thing
+                    If COMPDATA.WorkspacePref.SnapToGrid <> 0 Then 'Snap it if we are doing the grid thing
                         ' Junctions are moved off other junctions only while grid snapping is on.
                         MoveJunctionOffAJunction(CType(E.Current.Parent, RENVEVIADiagramJunction), Diagram, False)
                     End If
@@ -508,7 +508,7 @@ GetOutNow:
 
 
                 Case TypeOf E.Current Is RENVEVIADiagramJunction
-                    If COMPDATA.WorkspacePref.SnapToGrid() <> 0 Then 'Snap it if we are doing the grid thing
+                    If COMPDATA.WorkspacePref.SnapToGrid <> 0 Then 'Snap it if we are doing the grid thing
                         MoveJunctionOffAJunction(CType(E.Current, RENVEVIADiagramJunction), Diagram, False)
                     End If
 

@@ -123,16 +123,16 @@ Partial Module WORKMOD
             For AnnotIndex = 1 To NAnnot
                 BoundaryCount = AnnotArray(AnnotIndex)
                 If ScaleFlipVertical Then
-                    TempPoint.Y = AnnotationMgr.Annotations(BoundaryCount).GoAnnotation.Center.Y * ScaleFactor
+                    TempPoint.Y = AnnotationMgr.Annotation(BoundaryCount).GoAnnotation.Center.Y * ScaleFactor
                 Else
-                    TempPoint.Y = AnnotationMgr.Annotations(BoundaryCount).GoAnnotation.Center.Y
+                    TempPoint.Y = AnnotationMgr.Annotation(BoundaryCount).GoAnnotation.Center.Y
                 End If
                 If ScaleFlipHorizontal Then
-                    TempPoint.X = AnnotationMgr.Annotations(BoundaryCount).GoAnnotation.Center.X * ScaleFactor
+                    TempPoint.X = AnnotationMgr.Annotation(BoundaryCount).GoAnnotation.Center.X * ScaleFactor
                 Else
-                    TempPoint.X = AnnotationMgr.Annotations(BoundaryCount).GoAnnotation.Center.X
+                    TempPoint.X = AnnotationMgr.Annotation(BoundaryCount).GoAnnotation.Center.X
                 End If
-                AnnotationMgr.Annotations(BoundaryCount).GoAnnotation.Center = TempPoint
+                AnnotationMgr.Annotation(BoundaryCount).GoAnnotation.Center = TempPoint
             Next AnnotIndex
 
 
@@ -193,16 +193,16 @@ Partial Module WORKMOD
             For AnnotIndex = 1 To NAnnot
                 p = AnnotArray(AnnotIndex)
                 If ScaleFlipVertical Then
-                    TempPoint.Y = AnnotationMgr.Annotations(p).GoAnnotation.Center.Y + (2 * (Y - AnnotationMgr.Annotations(p).GoAnnotation.Center.Y))
+                    TempPoint.Y = AnnotationMgr.Annotation(p).GoAnnotation.Center.Y + (2 * (Y - AnnotationMgr.Annotation(p).GoAnnotation.Center.Y))
                 Else
-                    TempPoint.Y = AnnotationMgr.Annotations(p).GoAnnotation.Center.Y
+                    TempPoint.Y = AnnotationMgr.Annotation(p).GoAnnotation.Center.Y
                 End If
                 If ScaleFlipHorizontal Then
-                    TempPoint.X = AnnotationMgr.Annotations(p).GoAnnotation.Center.X + (2 * (X - AnnotationMgr.Annotations(p).GoAnnotation.Center.X))
+                    TempPoint.X = AnnotationMgr.Annotation(p).GoAnnotation.Center.X + (2 * (X - AnnotationMgr.Annotation(p).GoAnnotation.Center.X))
                 Else
-                    TempPoint.X = AnnotationMgr.Annotations(p).GoAnnotation.Center.X
+                    TempPoint.X = AnnotationMgr.Annotation(p).GoAnnotation.Center.X
                 End If
-                AnnotationMgr.Annotations(p).GoAnnotation.Center = TempPoint
+                AnnotationMgr.Annotation(p).GoAnnotation.Center = TempPoint
             Next AnnotIndex
         End If
 
@@ -351,7 +351,7 @@ Partial Module WORKMOD
                     ' the result is AnnotArray(1) = 2, AnnotArray(2) = 4 and NumAnnots = 2.
                     ReDim AnnotArray(NumAnnots)
                     For Index = 1 To NumAnnots
-                        If AnnotationMgr.Annotations(Index).IsShownOnWorkspace Then
+                        If AnnotationMgr.Annotation(Index).IsShownOnWorkspace Then
                             TotalShown = TotalShown + 1
                             AnnotArray(TotalShown) = Index
                         End If
@@ -375,7 +375,7 @@ Partial Module WORKMOD
                 If NumAnnots > 0 Then
                     ReDim AnnotArray(NumAnnots)
                     For Index = 1 To NumAnnots
-                        If AnnotationMgr.Annotations(Index).IsShownOnVR Then
+                        If AnnotationMgr.Annotation(Index).IsShownOnVR Then
                             TotalShown = TotalShown + 1
                             AnnotArray(TotalShown) = Index
                         End If

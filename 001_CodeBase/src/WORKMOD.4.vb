@@ -182,7 +182,7 @@ Partial Module WORKMOD
             Msg = "Calling CheckList_Status(checkListDefinePipesJcts)"
             WriteDebugLineToFile(Msg, 0, "", 1, 0, False)
         End If
-        FORMMDI(enumCheckListForms.checkListDefinePipesJcts) = False
+        FORMMDI(ChecklistEnum.checkListDefinePipesJcts) = False
 
         If GeneralDebugFlag = gendebugEnum.gendebugStatup Then
             Msg = "Calling UpdateEditMenus"
@@ -341,18 +341,18 @@ Partial Module WORKMOD
                     ' The sign of the delta tells which end sits on the aligning edge. Example:
                     ' align left to 50 with the pipe running from 120 to 80. hDelta is -40, so the
                     ' last vertex goes to 50 and the first to 90.
-                    hDelta = .PointEnd.X - .get_Xwksp(1)
-                    vDelta = .PointEnd.Y - .get_Ywksp(1)
+                    hDelta = .PointEnd.X - .Xwksp(1)
+                    vDelta = .PointEnd.Y - .Ywksp(1)
                     Select Case AlignFlag
                         Case 0 'left
                             If hDelta > 0 Then
                                 'left to right
-                                .set_Xwksp(1, FarthestOnLeft)
-                                .set_Xwksp(.NumVerticies, FarthestOnLeft + hDelta)
+                                .Xwksp(1) = FarthestOnLeft
+                                .Xwksp(.NumVerticies) = FarthestOnLeft + hDelta
                             Else
                                 'right to left
-                                .set_Xwksp(.NumVerticies, FarthestOnLeft)
-                                .set_Xwksp(1, FarthestOnLeft - hDelta)
+                                .Xwksp(.NumVerticies) = FarthestOnLeft
+                                .Xwksp(1) = FarthestOnLeft - hDelta
                             End If
                         ' Centering puts the pipe's midpoint at (left + right) / 2. Example:
                         ' bounds 0 and 100 with hDelta 40 give start 30 and end 70.
@@ -360,53 +360,53 @@ Partial Module WORKMOD
                             'center as is
                             If hDelta > 0 Then
                                 'left to right
-                                .set_Xwksp(1, (FarthestOnLeft + FarthestOnRight - hDelta) / 2)
-                                .set_Xwksp(.NumVerticies, (FarthestOnLeft + FarthestOnRight + hDelta) / 2)
+                                .Xwksp(1) = (FarthestOnLeft + FarthestOnRight - hDelta) / 2
+                                .Xwksp(.NumVerticies) = (FarthestOnLeft + FarthestOnRight + hDelta) / 2
                             Else
                                 'right to left
-                                .set_Xwksp(.NumVerticies, (FarthestOnLeft + FarthestOnRight + hDelta) / 2)
-                                .set_Xwksp(1, (FarthestOnLeft + FarthestOnRight - hDelta) / 2)
+                                .Xwksp(.NumVerticies) = (FarthestOnLeft + FarthestOnRight + hDelta) / 2
+                                .Xwksp(1) = (FarthestOnLeft + FarthestOnRight - hDelta) / 2
                             End If
                         Case 2 'right
                             If hDelta > 0 Then
                                 'left to right
-                                .set_Xwksp(.NumVerticies, FarthestOnRight)
-                                .set_Xwksp(1, FarthestOnRight - hDelta)
+                                .Xwksp(.NumVerticies) = FarthestOnRight
+                                .Xwksp(1) = FarthestOnRight - hDelta
                             Else
                                 'right to left
-                                .set_Xwksp(1, FarthestOnRight)
-                                .set_Xwksp(.NumVerticies, FarthestOnRight + hDelta)
+                                .Xwksp(1) = FarthestOnRight
+                                .Xwksp(.NumVerticies) = FarthestOnRight + hDelta
                             End If
                         Case 3 'top
                             If vDelta > 0 Then
                                 'top to bottom
-                                .set_Ywksp(1, FarthestOnTop)
-                                .set_Ywksp(.NumVerticies, FarthestOnTop + vDelta)
+                                .Ywksp(1) = FarthestOnTop
+                                .Ywksp(.NumVerticies) = FarthestOnTop + vDelta
                             Else
                                 'bottom to top
-                                .set_Ywksp(.NumVerticies, FarthestOnTop)
-                                .set_Ywksp(1, FarthestOnTop - vDelta)
+                                .Ywksp(.NumVerticies) = FarthestOnTop
+                                .Ywksp(1) = FarthestOnTop - vDelta
                             End If
                         Case 4 'horizontal center
                             'center as is
                             If vDelta > 0 Then
                                 'top to bottom
-                                .set_Ywksp(1, (FarthestOnTop + FarthestOnBottom - vDelta) / 2)
-                                .set_Ywksp(.NumVerticies, (FarthestOnTop + FarthestOnBottom + vDelta) / 2)
+                                .Ywksp(1) = (FarthestOnTop + FarthestOnBottom - vDelta) / 2
+                                .Ywksp(.NumVerticies) = (FarthestOnTop + FarthestOnBottom + vDelta) / 2
                             Else
                                 'bottom to top
-                                .set_Ywksp(.NumVerticies, (FarthestOnTop + FarthestOnBottom + vDelta) / 2)
-                                .set_Ywksp(1, (FarthestOnTop + FarthestOnBottom - vDelta) / 2)
+                                .Ywksp(.NumVerticies) = (FarthestOnTop + FarthestOnBottom + vDelta) / 2
+                                .Ywksp(1) = (FarthestOnTop + FarthestOnBottom - vDelta) / 2
                             End If
                         Case 5 'bottom
                             If vDelta > 0 Then
                                 'top to bottom
-                                .set_Ywksp(.NumVerticies, FarthestOnBottom)
-                                .set_Ywksp(1, FarthestOnBottom - vDelta)
+                                .Ywksp(.NumVerticies) = FarthestOnBottom
+                                .Ywksp(1) = FarthestOnBottom - vDelta
                             Else
                                 'bottom to top
-                                .set_Ywksp(1, FarthestOnBottom)
-                                .set_Ywksp(.NumVerticies, FarthestOnBottom + vDelta)
+                                .Ywksp(1) = FarthestOnBottom
+                                .Ywksp(.NumVerticies) = FarthestOnBottom + vDelta
                             End If
                     End Select
                     Call .UpdateLabel(True)

@@ -264,7 +264,7 @@ Partial Module WORKMOD
 146:        For a = 1 To .NumAnnotations
                 ' An annotation that is selected but not shown on the workspace is deselected here
                 ' and left out of the count.
-                With .Item(a)
+                With .Annotation(a)
 148:                If .Selected = True Then
 150:                    If .IsShownOnWorkspace Then
 152:                        NumberSelectedAnnotations = NumberSelectedAnnotations + 1
@@ -313,7 +313,7 @@ Partial Module WORKMOD
 
 144:    With AnnotationMgr
 146:        For ann = 1 To .NumAnnotations
-                With .Item(ann)
+                With .Annotation(ann)
 148:                If .Selected = True Then
                         FORMWorkspace.DiagramWS.Selection.Add(.GoAnnotation)
                     End If
@@ -550,8 +550,8 @@ Partial Module WORKMOD
 
         For i = 1 To NumberSelectedAnnotations
             aIndex = SelectAnnotationArray(i)
-            If AnnotationMgr.Item(aIndex) IsNot Nothing Then
-                If AnnotationMgr.Item(aIndex).Locked Then
+            If AnnotationMgr.Annotation(aIndex) IsNot Nothing Then
+                If AnnotationMgr.Annotation(aIndex).Locked Then
                     SelectedItemLocked = True
                     Exit For
                 End If

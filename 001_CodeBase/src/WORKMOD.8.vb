@@ -540,17 +540,17 @@ Partial Module WORKMOD
 
         ' Place advances with each call, so reads must follow the order written by
         ' ComposePipeInfoString.
-        GetIntegerData(OneLine, Place, sepTypeEnum.COMMAtype, Pipe, LclErr)
-        GetIntegerData(OneLine, Place, sepTypeEnum.COMMAtype, PipeNumber_Caption, LclErr)
-        GetIntegerData(OneLine, Place, sepTypeEnum.COMMAtype, NumVert, LclErr)
+        GetIntegerData(OneLine, Place, sepTypeEnum.SepTypeComma, Pipe, LclErr)
+        GetIntegerData(OneLine, Place, sepTypeEnum.SepTypeComma, PipeNumber_Caption, LclErr)
+        GetIntegerData(OneLine, Place, sepTypeEnum.SepTypeComma, NumVert, LclErr)
 
 
         ' Index 0 is unused. A count of 0 leaves single-slot arrays and reads no pairs.
         ReDim XVert(NumVert)
         ReDim YVert(NumVert)
         For n = 1 To NumVert
-            GetSingleData(OneLine, Place, sepTypeEnum.COMMAtype, XVert(n), LclErr)
-            GetSingleData(OneLine, Place, sepTypeEnum.COMMAtype, YVert(n), LclErr)
+            GetSingleData(OneLine, Place, sepTypeEnum.SepTypeComma, XVert(n), LclErr)
+            GetSingleData(OneLine, Place, sepTypeEnum.SepTypeComma, YVert(n), LclErr)
         Next n
     End Sub
 #End Region

@@ -5,12 +5,6 @@ Partial Module WORKMOD
   Public JunctionImages As New RENVEVIAJunctionImages
 
 #Region "BoundaryLimits"
-  Structure RENVEVIABounds
-    Dim XMin As Single
-    Dim YMin As Single
-    Dim XMax As Single
-    Dim YMax As Single
-  End Structure
   Public LastCopySelectionBounds As New RENVEVIABounds
   Public ClipStringBounds As New RENVEVIABounds
   Public DisableMouseWheel As Boolean = False

@@ -134,7 +134,7 @@ Partial Friend Class WorkspaceDisplayForm
             ListValue = LST_ShowPipes.AFTList.Item(Index).Value
             Name_Renamed = LST_ShowPipes.AFTList.Item(Index).Name
             WhichIcon = CountTabs(Name_Renamed)
-            cPipe = PipeObj.Item(ListValue)
+            cPipe = PipeObj(ListValue)
             ' Column 0 means ShowAsLine and column 1 means NeverShow. Any other result leaves the
             ' pipe's state as it was.
             If WhichIcon = 0 Then
@@ -154,7 +154,7 @@ Partial Friend Class WorkspaceDisplayForm
             ListValue = LST_ShowJcts.AFTList.Item(Index).Value
             Name_Renamed = LST_ShowJcts.AFTList.Item(Index).Name
             WhichIcon = CountTabs(Name_Renamed)
-            cJct = JctObj.Item(ListValue)
+            cJct = JctObj(ListValue)
             Response = cJct.ShowOnWorkspace
             cJct = Nothing
         Next Index
@@ -253,25 +253,25 @@ Partial Friend Class WorkspaceDisplayForm
         NumJctIcons = 0
         For ListIndex = 0 To LST_ShowJcts.AFTList.Count - 1
             Index = LST_ShowJcts.AFTList.Item(ListIndex).Value
-            Name_Renamed = ToSTR(JctObj.Item(Index).Number) & Chr(9) & JctObj.Item(Index).Name
+            Name_Renamed = ToSTR(JctObj(Index).Number) & Chr(9) & JctObj(Index).Name
             ' The type text is added only when the junction's name differs from it, so an
             ' unrenamed junction doesn't show its type twice.
-            If JctObj.Item(Index).Name <> JunctionTypeText(JctObj.Item(Index).JctType) Then
-                Name_Renamed = Name_Renamed & " " & AddParen(JunctionTypeText(JctObj.Item(Index).JctType), False)
+            If JctObj(Index).Name <> JunctionTypeText(JctObj(Index).JctType) Then
+                Name_Renamed = Name_Renamed & " " & AddParen(JunctionTypeText(JctObj(Index).JctType), False)
             End If
             ' The marker column follows the display state: 0 ShowAsIcon, 1 ShowAsIconYellow, 2
             ' ShowAsIconRed, 3 NeverShow. Only column 0 is counted as a shown icon. Any other
             ' state keeps the name LoadJctsIntoList gave it.
-            If JctObj.Item(Index).ShowOnWorkspace = eShowOnWorkspace.ShowAsIcon Then
+            If JctObj(Index).ShowOnWorkspace = eShowOnWorkspace.ShowAsIcon Then
                 ' Every prefix is one x among four tabs, five characters in total. The shift and
                 ' OK code depend on this width.
                 LST_ShowJcts.AFTList.Item(ListIndex).Name = "x" & Chr(9) & Chr(9) & Chr(9) & Chr(9) & Name_Renamed
                 NumJctIcons = NumJctIcons + 1
-            ElseIf JctObj.Item(Index).ShowOnWorkspace = eShowOnWorkspace.ShowAsIconYellow Then
+            ElseIf JctObj(Index).ShowOnWorkspace = eShowOnWorkspace.ShowAsIconYellow Then
                 LST_ShowJcts.AFTList.Item(ListIndex).Name = Chr(9) & "x" & Chr(9) & Chr(9) & Chr(9) & Name_Renamed
-            ElseIf JctObj.Item(Index).ShowOnWorkspace = eShowOnWorkspace.ShowAsIconRed Then
+            ElseIf JctObj(Index).ShowOnWorkspace = eShowOnWorkspace.ShowAsIconRed Then
                 LST_ShowJcts.AFTList.Item(ListIndex).Name = Chr(9) & Chr(9) & "x" & Chr(9) & Chr(9) & Name_Renamed
-            ElseIf JctObj.Item(Index).ShowOnWorkspace = eShowOnWorkspace.NeverShow Then
+            ElseIf JctObj(Index).ShowOnWorkspace = eShowOnWorkspace.NeverShow Then
                 LST_ShowJcts.AFTList.Item(ListIndex).Name = Chr(9) & Chr(9) & Chr(9) & "x" & Chr(9) & Name_Renamed
             End If
         Next ListIndex
@@ -284,13 +284,13 @@ Partial Friend Class WorkspaceDisplayForm
         NumPipeShown = 0
         For ListIndex = 0 To LST_ShowPipes.AFTList.Count - 1
             index = LST_ShowPipes.AFTList.Item(ListIndex).Value
-            Name_Renamed = ToSTR(PipeObj.Item(index).Number) & Chr(9) & PipeObj.Item(index).Name
+            Name_Renamed = ToSTR(PipeObj(index).Number) & Chr(9) & PipeObj(index).Name
             ' Column 0 is ShowAsLine and column 1 is NeverShow. Any other state keeps the name
             ' LoadPipesIntoList gave it.
-            If PipeObj.Item(index).ShowOnWorkspace = eShowOnWorkspace.ShowAsLine Then
+            If PipeObj(index).ShowOnWorkspace = eShowOnWorkspace.ShowAsLine Then
                 LST_ShowPipes.AFTList.Item(ListIndex).Name = "x" & Chr(9) & Chr(9) & Chr(9) & Chr(9) & Name_Renamed
                 NumPipeShown = NumPipeShown + 1
-            ElseIf PipeObj.Item(index).ShowOnWorkspace = eShowOnWorkspace.NeverShow Then
+            ElseIf PipeObj(index).ShowOnWorkspace = eShowOnWorkspace.NeverShow Then
                 LST_ShowPipes.AFTList.Item(ListIndex).Name = Chr(9) & "x" & Chr(9) & Chr(9) & Chr(9) & Name_Renamed
             End If
         Next ListIndex

@@ -293,15 +293,6 @@ Partial Friend Class WorkspaceForm
 
     End Sub
 
-    Public Property ShowLockState() As ShowLockStateEnum
-        Get
-            Return _ShowLockState
-        End Get
-        Set(ByVal Value As ShowLockStateEnum)
-            _ShowLockState = Value
-        End Set
-    End Property
-
     Public Sub Form_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         ' In prepaste mode, key presses are ignored here.
         If WorkspaceMode = workspaceModeEnum.workspaceModePrepaste Then
@@ -365,15 +356,6 @@ Partial Friend Class WorkspaceForm
             setWorkspaceMode(workspaceModeEnum.workspaceModeNone)
         End If
     End Sub
-
-    Public Property ToolboxInitialized() As Boolean
-        Get
-            Return _ToolboxInitialized
-        End Get
-        Set(ByVal Value As Boolean)
-            _ToolboxInitialized = Value
-        End Set
-    End Property
 
     Public Sub initializeToolbox()
         ' IMG_Toolbox is used from index 1. Index N holds junction type N, matching

@@ -445,7 +445,7 @@ Proc_Exit:
                                     If TypeOf obj Is AFTDiagramLabel Then
                                         Try
                                             If TypeOf CType(obj, AFTDiagramLabel).ParentObj Is RENVEVIADiagramJunction Then
-                                                CType(CType(obj, AFTDiagramLabel).ParentObj, RENVEVIADiagramJunction).AFTPaintSelected = True
+                                                CType(CType(obj, AFTDiagramLabel).ParentObj, RENVEVIADiagramJunction).RENVEVIAPaintSelected = True
                                                 TempJunctions.Add(CType(CType(obj, AFTDiagramLabel).ParentObj, RENVEVIADiagramJunction))
                                             End If
                                         Catch ex As Exception
@@ -702,7 +702,7 @@ Proc_Exit:
                                     If TypeOf CType(selEnum.Current, AFTDiagramLabel).ParentObj Is RENVEVIADiagramJunction Then
                                         ' The label keeps its dragged position instead of its
                                         ' default one.
-                                        CType(CType(selEnum.Current, AFTDiagramLabel).ParentObj, RENVEVIADiagramJunction).AFTJunction.WSLabelDefaultLocation = False
+                                        CType(CType(selEnum.Current, AFTDiagramLabel).ParentObj, RENVEVIADiagramJunction).RENVEVIAJunction.WSLabelDefaultLocation = False
                                     ElseIf TypeOf CType(selEnum.Current, AFTDiagramLabel).ParentObj Is AFTDiagramPipe Then
                                         CType(CType(selEnum.Current, AFTDiagramLabel).ParentObj, AFTDiagramPipe).AFTPipe.WSLabelDefaultLocation = False
                                     End If

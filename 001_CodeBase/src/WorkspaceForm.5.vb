@@ -185,13 +185,13 @@ SkipUndoCheck:
                                 UndoFlag = editEnum.EditNone
                             End With
                         Case workspaceModeEnum.workspaceModeDrawMultiplePipe, workspaceModeEnum.workspaceModeDrawSinglePipe
-                            If DiagramWS.RENVEVIAPipeDrawStyle = AFTDiagram.RENVEVIAPipeDrawStyleEnum.Isometric Then
+                            If DiagramWS.AFTPipeDrawStyle = AFTDiagram.AFTPipeDrawStyleEnum.Isometric Then
                                 ' In isometric drawing the pipe snaps before PipeChangeEffect, so
                                 ' the model gets the snapped coordinates.
-                                GoCurrentPipe.RENVEVIASnapToGrid(DiagramWS)
+                                GoCurrentPipe.AFTSnapToGrid(DiagramWS)
                             End If
-                            PipeChangeEffect(GoCurrentPipe.RENVEVIAPipe.PipeIndex, True)
-                            GoCurrentPipe.RENVEVIAPipe.UpdateLabel(True)
+                            PipeChangeEffect(GoCurrentPipe.AFTPipe.PipeIndex, True)
+                            GoCurrentPipe.AFTPipe.UpdateLabel(True)
 
                             UpdateObjectLabel(GoCurrentPipe)
                             DiagramWS.Selection.Clear()

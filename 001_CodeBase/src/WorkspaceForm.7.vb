@@ -6,10 +6,6 @@ Imports Northwoods.Go
 Partial Friend Class WorkspaceForm
     Inherits System.Windows.Forms.Form
 
-    Private _tb_ZoomGlobalTrackEnable As Boolean
-
-    Public Property WorkspaceMode As workspaceModeEnum
-
     Friend Sub mnu_AlternateIconsToolStripMenuItem()
         ' Any style other than transparent switches to transparent.
         If WorkspacePref.JctIconStyle = JctIconStyleEnum.jcticonstyleTransparent Then
@@ -460,14 +456,6 @@ Partial Friend Class WorkspaceForm
         FORMMenus.DoZoom("Fit", DiagramWS)
     End Sub
 
-    Friend Property tb_ZoomGlobalTrackEnable() As Boolean
-        Get
-            Return _tb_ZoomGlobalTrackEnable
-        End Get
-        Set(ByVal Value As Boolean)
-            _tb_ZoomGlobalTrackEnable = Value
-        End Set
-    End Property
     Private Sub tb_ZoomGlobalTrack_Scroll(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tb_ZoomGlobalTrack.Scroll
     End Sub
 

@@ -95,7 +95,7 @@ Partial Class WorkspaceForm
         Me.pnlDiagram = New AFTPanel
         Me.SBR = New C1.Win.C1Ribbon.C1StatusBar
         Me.SBR_Text = New C1.Win.C1Ribbon.RibbonLabel
-        Me.RenveviaLabelPoweredBy1 = New AFTLabelPoweredBy
+        Me.AftLabelPoweredBy1 = New AFTLabelPoweredBy
         Me.BTN_AlertText = New C1.Win.C1Ribbon.RibbonButton
         Me.AlertTextSeparator = New C1.Win.C1Ribbon.RibbonSeparator
         Me.tb_ZoomFit = New C1.Win.C1Ribbon.RibbonButton
@@ -1107,7 +1107,7 @@ Partial Class WorkspaceForm
         Me.SBR.LeftPaneItems.Add(Me.SBR_Text)
         Me.SBR.Location = New System.Drawing.Point(0, 566)
         Me.SBR.Name = "SBR"
-        Me.SBR.RightPaneItems.Add(Me.RenveviaLabelPoweredBy1)
+        Me.SBR.RightPaneItems.Add(Me.AftLabelPoweredBy1)
         Me.SBR.RightPaneItems.Add(Me.BTN_AlertText)
         Me.SBR.RightPaneItems.Add(Me.AlertTextSeparator)
         Me.SBR.RightPaneItems.Add(Me.tb_ZoomFit)
@@ -1128,12 +1128,12 @@ Partial Class WorkspaceForm
         Me.SBR_Text.Name = "SBR_Text"
         Me.SBR_Text.Text = "Status"
         '
-        'RenveviaLabelPoweredBy1
+        'AftLabelPoweredBy1
         '
-        Me.RenveviaLabelPoweredBy1.BackColor = System.Drawing.Color.White
-        Me.RenveviaLabelPoweredBy1.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.RenveviaLabelPoweredBy1.Name = "RenveviaRibbonButton1"
-        Me.RenveviaLabelPoweredBy1.Width = 150
+        Me.AftLabelPoweredBy1.BackColor = System.Drawing.Color.White
+        Me.AftLabelPoweredBy1.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.AftLabelPoweredBy1.Name = "RenveviaRibbonButton1"
+        Me.AftLabelPoweredBy1.Width = 150
         '
         'BTN_AlertText
         '

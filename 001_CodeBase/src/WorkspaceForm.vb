@@ -170,16 +170,6 @@ Partial Class WorkspaceForm
 
     Private LabelSource As Boolean
 
-    ''' <summary>
-    ''' Values are implicit, None is 0 and ReadOnly_ is 1. The trailing underscore is needed because
-    ''' ReadOnly is a keyword.
-    ''' </summary>
-    Public Enum ShowLockStateEnum
-        None
-        ' Labeled Selection Mode Read-Only
-        ReadOnly_
-    End Enum
-
     Private mvarToolboxState As Integer
     Private ResizingToolbox As Boolean
     Private mvarToolboxDefaultWidthSmall As Integer
@@ -213,13 +203,6 @@ Partial Class WorkspaceForm
     Public Property ToolboxInitialized As Boolean = False
 #End Region
 
-    ''' <summary>
-    ''' Win32 call that releases an icon handle. An Icon built with Icon.FromHandle does not free
-    ''' its handle when disposed, so a handle made that way must be passed here once nothing draws
-    ''' with it. A nonzero return means the handle was destroyed.
-    ''' </summary>
-    Public Declare Function DestroyIcon Lib "user32.dll" (ByVal hIcon As IntPtr) As IntPtr
-
     'Variables for maintaining status of ToolboxPipe and handle Enable/Disable
     Private _LockImage As System.Drawing.Bitmap
     Private tbLoaded As Boolean
@@ -227,7 +210,7 @@ Partial Class WorkspaceForm
     Private bmpDrag As System.Drawing.Bitmap
     Private icoDrag As System.Drawing.Icon
     Private GoCurrentPipe As AFTDiagramPipe
-    Private GoCurrentAnnotation As AFTDiagramAnnotation
+    Friend GoCurrentAnnotation As AFTDiagramAnnotation
     Private GoCurrentJunction As RENVEVIADiagramJunction
     Dim StartPoint As PointF
     Dim selArray() As Northwoods.Go.GoObject

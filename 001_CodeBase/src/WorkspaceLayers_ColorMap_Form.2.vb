@@ -101,7 +101,7 @@ Partial Friend Class WorkspaceLayers_ColorMap_Form
 
         ' For the color map just use the workspace global font
         If VisualOutput.Font Is Nothing Then
-            VisualOutput.Font = WorkspacePref.WkspFont
+            VisualOutput.Font = WorkspacePref.Font
         End If
 
         CMB_NumberOfConditions.BindStart()

@@ -1048,8 +1048,8 @@ Partial Class WorkspaceLayers_DisplayText_ObjSelections_UC
 
     End Sub
     Friend WithEvents pnl_Bottom As System.Windows.Forms.Panel
-    Public WithEvents pnl_ShowPipes As CodeBase.AFTPanel
-    Public WithEvents pnl_ShowJcts As CodeBase.AFTPanel
+    Friend WithEvents pnl_ShowPipes As CodeBase.AFTPanel
+    Friend WithEvents pnl_ShowJcts As CodeBase.AFTPanel
     Public WithEvents BTN_SelectJcts_All As System.Windows.Forms.Button
     Public WithEvents BTN_SelectJcts_None As System.Windows.Forms.Button
     Public WithEvents BTN_SelectJcts_Invert As System.Windows.Forms.Button

@@ -494,7 +494,7 @@ Partial Class WorkspaceLayers_GlobalSettings_Form
     Public WithEvents BTN_BackColor As System.Windows.Forms.Button
     Friend WithEvents LBL_BackColor As System.Windows.Forms.Label
     Public WithEvents FRM_TextOptions As System.Windows.Forms.GroupBox
-    Public WithEvents LST_TextOptions As AFTCheckedListBox
+    Friend WithEvents LST_TextOptions As AFTCheckedListBox
     Public WithEvents FRM_Font As System.Windows.Forms.GroupBox
     Public WithEvents BTN_Fonts_Data As System.Windows.Forms.Button
     Public WithEvents BTN_Fonts_Title As System.Windows.Forms.Button
@@ -506,7 +506,7 @@ Partial Class WorkspaceLayers_GlobalSettings_Form
     Public WithEvents LBL_TitleFontCaption As System.Windows.Forms.Label
     Public WithEvents LBL_TextFontCaption As System.Windows.Forms.Label
     Public WithEvents FRM_NumberFormat As System.Windows.Forms.GroupBox
-    Public WithEvents CMB_Digits As CodeBase.AFTComboBox
+    Friend WithEvents CMB_Digits As CodeBase.AFTComboBox
     Public WithEvents LBL_Digits As System.Windows.Forms.Label
     Friend WithEvents BTN_OK As System.Windows.Forms.Button
     Friend WithEvents PIC_GridInfo As System.Windows.Forms.PictureBox

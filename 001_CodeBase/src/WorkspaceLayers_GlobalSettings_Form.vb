@@ -67,9 +67,9 @@ Public Class WorkspaceLayers_GlobalSettings_Form
             If appNumberEnum <> appNumber.TypeUnknown Then
                 .AFTListAdd("Show Scenario Name", Workspace_Layers_Module.WorkspaceLayers_GlobalSettings.textoptEnum.textoptShowGroupName)
             End If
-            .AFTListAdd("Show Units in Legend", Workspace_Layers_Module.WorkspaceLayers_GlobalSettings.textoptEnum.textoptShowUnits)
+            .AFTListAdd("Show Units in Legend", Workspace_Layers_Module.WorkspaceLayers_GlobalSettings.textoptEnum.textoptLegendUnits)
             ' The time item is listed only for transient XTS analyses with XTSEnabled.
-            If FORMMDI.AnalysisType = analysisTypeEnum.analysisTypeTransientXTS And XTSEnabled Then .AFTListAdd("Show Time for Displayed Results", Workspace_Layers_Module.WorkspaceLayers_GlobalSettings.textoptEnum.textoptTime)
+            If FORMMDI.AnalysisType = analysisTypeEnum.analysisTypeTransientXTS And XTSEnabled Then .AFTListAdd("Show Time for Displayed Results", Workspace_Layers_Module.WorkspaceLayers_GlobalSettings.textoptEnum.textoptXTSTime)
             .BindEnd()
         End With
 
@@ -143,7 +143,7 @@ Public Class WorkspaceLayers_GlobalSettings_Form
         LayerRefreshTitleLegend()
 
         'Refresh all layers if the legend setting has changed.
-        If LST_TextOptions.AFTList.Item(e.Index).Value = Workspace_Layers_Module.WorkspaceLayers_GlobalSettings.textoptEnum.textoptShowUnits Then ApplyCurrentLayersToWorkspace()
+        If LST_TextOptions.AFTList.Item(e.Index).Value = Workspace_Layers_Module.WorkspaceLayers_GlobalSettings.textoptEnum.textoptLegendUnits Then ApplyCurrentLayersToWorkspace()
     End Sub
 
     Private Sub ShowTooltip(ByVal Title As String, ByVal Tip As String, Optional ByVal Image As System.Drawing.Bitmap = Nothing)

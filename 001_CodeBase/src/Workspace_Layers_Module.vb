@@ -112,9 +112,9 @@ Module Workspace_Layers_Module
             NumDigits = 2
             ' Fonts derive from the workspace preference font: the label keeps its size, the title
             ' is 14 points and the legend 12, all in the same family and style.
-            LabelFont = New Font(WorkspacePref.WkspFont, WorkspacePref.WkspFont.Style)
-            TitleFont = New Font(WorkspacePref.WkspFont.FontFamily, 14, WorkspacePref.WkspFont.Style)
-            LegendFont = New Font(WorkspacePref.WkspFont.FontFamily, 12, WorkspacePref.WkspFont.Style)
+            LabelFont = New Font(WorkspacePref.Font, WorkspacePref.Font.Style)
+            TitleFont = New Font(WorkspacePref.Font.FontFamily, 14, WorkspacePref.Font.Style)
+            LegendFont = New Font(WorkspacePref.Font.FontFamily, 12, WorkspacePref.Font.Style)
             TitleLocation = New PointF(0, 0)
             LegendLocation = New PointF(0, 0)
             ColorMapLegendLocation = New PointF(0, 0)

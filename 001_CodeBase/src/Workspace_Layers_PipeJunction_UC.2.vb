@@ -88,10 +88,7 @@ Partial Public Class Workspace_Layers_PipeJunction_UC
         End If
     End Sub
 
-    Friend Property CurrentLayerRow As Workspace_Layers_DS.LayerRow
-    Friend Property CurrentLayerSettingRow As Workspace_Layers_DS.LayerSettingPipesJunctionsRow
-    Friend Property CurrentLayerNode As TreeListNode
-    Private LoadFlag As Boolean, settingCheckBoxState As Boolean = False
+    Private LoadFlag As Boolean
     Private NodesPipes As New SortedDictionary(Of Integer, TreeListNode)
     Private NodesJcts As New SortedDictionary(Of Integer, TreeListNode)
     Private Sub Me_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Load
@@ -126,8 +123,8 @@ Partial Public Class Workspace_Layers_PipeJunction_UC
         mPipe_ShownOnLayer.Text = "Pipes Shown On " & CurrentLayerRow.LayerName
         mJct_ShownOnLayer.Text = "Junctions Shown On " & CurrentLayerRow.LayerName
 
-        tb_DefaultsPipeAFT.Text = AppName & " Defaults"
-        tb_DefaultsJctAFT.Text = AppName & " Defaults"
+        tb_DefaultsPipeRENVEVIA.Text = AppName & " Defaults"
+        tb_DefaultsJctRENVEVIA.Text = AppName & " Defaults"
         m_DefaultsAFT.Text = "Reset New Pipe/Junction Settings To " & AppName & " Defaults"
         'Check to see whether this is a valid layer for settings
         If 1 > CurrentLayerRow.LayerID Or CurrentLayerRow.LayerCategory <> 0 Then

@@ -1,9 +1,6 @@
 Partial Public Class Workspace_Layers_PipeJunction_UC
     Inherits System.Windows.Forms.UserControl
 
-    Friend Property CurrentLayerRow As Workspace_Layers_DS.LayerRow
-    Friend Property CurrentLayerNode As DevExpress.XtraTreeList.Nodes.TreeListNode
-
     Friend Enum TreelistSelectionEnum
         None
         All
@@ -130,7 +127,7 @@ Partial Public Class Workspace_Layers_PipeJunction_UC
                 ' is the empty Color value.
                 cl = ToolboxData(JctObj(Workspace_Mod.JctIndexFromTag(JctIndex)).JctType).RevertDefaultColor
                 If cl = Nothing Then
-                    cl = ToolboxData(JctObj(Workspace_Mod.JctIndexFromTag(JctIndex)).JctType).RENVEVIADefaultColor
+                    cl = ToolboxData(JctObj(Workspace_Mod.JctIndexFromTag(JctIndex)).JctType).AFTDefaultColor
                 End If
 
                 'Set the row
@@ -198,7 +195,7 @@ Partial Public Class Workspace_Layers_PipeJunction_UC
                 JctIndex = CInt(Node.GetValue(cl_JctTag))
                 ' Factory path: the color always comes from the junction type's factory color,
                 ' with no revert lookup.
-                cl = ToolboxData(JctObj(Workspace_Mod.JctIndexFromTag(JctIndex)).JctType).RENVEVIADefaultColor
+                cl = ToolboxData(JctObj(Workspace_Mod.JctIndexFromTag(JctIndex)).JctType).AFTDefaultColor
 
                 'Set the row
                 If Node.IsSelected = True Then

@@ -296,7 +296,7 @@ Partial Public Class Workspace_Layers_UC
                         LayerRow.LayerVisible = False
                     End If
                 Else
-                    If LayerRow.LayerCategory = LayerCategoryEnum.layerCatStandard Then
+                    If LayerRow.LayerCategory = LayerCategoryEnum.Standard Then
                         LayerRow.LayerVisible = Not (StandardLayerAreVisible)
                         If StandardLayerAreVisible And Not (LayerRow.LayerID = 1) Then
                             LayerRow.LayerEditable = Not (StandardLayerAreVisible)
@@ -305,7 +305,7 @@ Partial Public Class Workspace_Layers_UC
                 End If
 
                 LayerNode.SetValue(cl_LayerVisible, LayerRow.LayerVisible)
-                If LayerRow.LayerCategory = LayerCategoryEnum.layerCatStandard Then LayerNode.SetValue(cl_LayerEditable, LayerRow.LayerEditable)
+                If LayerRow.LayerCategory = LayerCategoryEnum.Standard Then LayerNode.SetValue(cl_LayerEditable, LayerRow.LayerEditable)
             End If
         Next
 

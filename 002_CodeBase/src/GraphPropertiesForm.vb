@@ -205,6 +205,7 @@ Partial Friend Class GraphPropertiesForm
         ImageDocument = New GraphPrintDocument(Me.GRA_Curve)
         PrintPreviewDlg = New PrintPreviewForm(ImageDocument)
         PrintPreviewDlg.ShowDialog()
+        PrintPreviewDlg.Dispose()
 
     End Sub
 

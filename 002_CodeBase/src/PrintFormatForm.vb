@@ -142,6 +142,7 @@ Friend Class PrintFormatForm
                 Dim PrintPreviewDlg As New PrintPreviewForm(PrintDoc)
                 Cursor.Current = System.Windows.Forms.Cursors.Default
                 PrintPreviewDlg.ShowDialog()
+                PrintPreviewDlg.Dispose()
 
             Case 1 ' Export Output 
                 Dim DLG As New SaveFileDialog

@@ -43,6 +43,17 @@ Friend NotInheritable Class Dialogs
             End Sub)
     End Sub
 
+    ''' <summary>
+    ''' Disposes the answered windows, as their callers leave them to the finalizer, which under
+    ''' Mono fails once their owner is gone.
+    ''' </summary>
+    Friend Shared Sub DisposeAnswered()
+        For Each f As Form In Seen
+            If Not f.IsDisposed AndAlso Not f.Visible Then f.Dispose()
+        Next
+        Seen.Clear()
+    End Sub
+
     ''' <summary>Clears the messages; any answer still waiting fails the test.</summary>
     Friend Shared Sub Reset()
         Dim Left As Integer = Replies.Count

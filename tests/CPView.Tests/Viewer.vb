@@ -20,6 +20,7 @@ Friend Module Viewer
 
     Friend Sub CloseMainWindow()
         ModelSavedFlag = True
+        Dialogs.DisposeAnswered()
         If Not MainForm.IsDisposed Then MainForm.Close()
         Dialogs.Reset()
     End Sub
