@@ -87,7 +87,7 @@ Module AFTAPI
 
         Public Function AFTAPICancelRun() As CodeBase.AFTAPI.ActionErrorEnum Implements CodeBase.AFTAPI.IAFTAPI.AFTAPICancelRun
             If AFTAPIModelRunStatus() = CodeBase.AFTAPI.SolverStatus.Running Then
-                FORMSolutionProgress.APICancel()
+                FORMIterate.APICancel()
             End If
             Return ActionErrorEnum.NoErrors
         End Function
@@ -243,7 +243,7 @@ Module AFTAPI
 
         Public Function AFTAPIModelRunStatus() As CodeBase.AFTAPI.SolverStatus Implements CodeBase.AFTAPI.IAFTAPI.AFTAPIModelRunStatus
 
-            If Not (FORMSolutionProgress Is Nothing) AndAlso FORMSolutionProgress.SolutionFormStatus = SolutionProgress_Form.solutionformEnum.solutionformRunning Then
+            If Not (FORMIterate Is Nothing) AndAlso FORMIterate.SolutionFormStatus = SolutionProgress_Form.solutionformEnum.solutionformRunning Then
                 Return SolverStatus.Running
 
             ElseIf OutputData.IsThereOutput Then
@@ -397,7 +397,7 @@ Module AFTAPI
 
         End Function
 
-        Public Function AFTAPIAddJctByCoords(JctType As CodeBase.GlobalDeclarations.JunctionTypeEnum, ObjectTag As Integer, XCoord As Double, YCoord As Double) As String Implements CodeBase.AFTAPI.IAFTAPI.AFTAPIAddJctByCoords
+        Public Function AFTAPIAddJctByCoords(JctType As CodeBase.GlobalMod.JunctionTypeEnum, ObjectTag As Integer, XCoord As Double, YCoord As Double) As String Implements CodeBase.AFTAPI.IAFTAPI.AFTAPIAddJctByCoords
 
             Dim JctIndex As Integer = CreateNewJct(JctType, ObjectTag, XCoord, YCoord)
             If JctIndex = -1 Then
@@ -409,7 +409,7 @@ Module AFTAPI
 
         End Function
 
-        Public Function AFTAPIAddJct(JctType As CodeBase.GlobalDeclarations.JunctionTypeEnum, ObjectTag As Integer, ConnectToPipeTag As Integer, PipeInletOutlet As String) As String Implements CodeBase.AFTAPI.IAFTAPI.AFTAPIAddJct
+        Public Function AFTAPIAddJct(JctType As CodeBase.GlobalMod.JunctionTypeEnum, ObjectTag As Integer, ConnectToPipeTag As Integer, PipeInletOutlet As String) As String Implements CodeBase.AFTAPI.IAFTAPI.AFTAPIAddJct
 
             Dim XCoord As Integer
             Dim YCoord As Integer
@@ -1073,7 +1073,7 @@ Module AFTAPI
 
         End Function
 
-        Private Function CreateNewJct(JctType As CodeBase.GlobalDeclarations.JunctionTypeEnum, JctTag As Integer, XCoord As Integer, YCoord As Integer) As Integer
+        Private Function CreateNewJct(JctType As CodeBase.GlobalMod.JunctionTypeEnum, JctTag As Integer, XCoord As Integer, YCoord As Integer) As Integer
 
             'Check to see if a model and scenario is defined
             If Not Workspace_Mod.OKToAddNewJunction Then Return -1
@@ -2007,8 +2007,8 @@ Module AFTAPI
         <System.ServiceModel.OperationContract()> Function AFTAPISetValue(ObjectType As CodeBase.AFTAPI.ObjectType, ObjectTag As Integer, ParameterID As CodeBase.AFTAPI.SetParameters, ChangeCode As CodeBase.AFTAPI.SetType, ChangeValue As Object, Optional ChangeUnits As String = Nothing) As String
 
         <System.ServiceModel.OperationContract()> Function AFTAPIRemoveObject(ObjectType As CodeBase.AFTAPI.ObjectType, ObjectTag As Integer) As String
-        <System.ServiceModel.OperationContract()> Function AFTAPIAddJctByCoords(JctType As CodeBase.GlobalDeclarations.JunctionTypeEnum, ObjectTag As Integer, XCoord As Double, YCoord As Double) As String
-        <System.ServiceModel.OperationContract()> Function AFTAPIAddJct(JctType As CodeBase.GlobalDeclarations.JunctionTypeEnum, ObjectTag As Integer, ConnectToPipeTag As Integer, PipeInletOutlet As String) As String
+        <System.ServiceModel.OperationContract()> Function AFTAPIAddJctByCoords(JctType As CodeBase.GlobalMod.JunctionTypeEnum, ObjectTag As Integer, XCoord As Double, YCoord As Double) As String
+        <System.ServiceModel.OperationContract()> Function AFTAPIAddJct(JctType As CodeBase.GlobalMod.JunctionTypeEnum, ObjectTag As Integer, ConnectToPipeTag As Integer, PipeInletOutlet As String) As String
         <System.ServiceModel.OperationContract()> Function AFTAPIAddPipeByCoords(ObjectTag As Integer, FromXCoord As Double, FromYCoord As Double, ToXCoord As Double, ToYCoord As Double) As String
         <System.ServiceModel.OperationContract()> Function AFTAPIAddPipe(ObjectTag As Integer, ConnectFromJctTag As Integer, ConnectToJctTag As Integer) As String
 

@@ -147,7 +147,7 @@ Friend Class AFTDiagramPipe
         If old.Location <> Bounds.Location Then
             Try
                 If Me.AFTAnchoredAnnotation Is Nothing Then
-                ElseIf AFTAnchoredAnnotation.AFTAnnotation.AnchorObjTag > 0 And AFTAnchoredAnnotation.AFTAnnotation.AnchorType = AnchorTypeEnum.AnchoredToObject Then
+                ElseIf AFTAnchoredAnnotation.AFTAnnotation.AnchorObjTag > 0 And AFTAnchoredAnnotation.AFTAnnotation.AnchorType = AnchorTypeEnums.AtPipe Then
                     ' The anchor tag must resolve to a pipe whose GoPipe is this link. Otherwise
                     ' the annotation belongs to another pipe.
                     If PipeObj(PipeIndexFromTag(Me.AFTAnchoredAnnotation.AFTAnnotation.AnchorObjTag)).GoPipe Is Me Then

@@ -1,4 +1,4 @@
-Partial Module AFTGraphFunctions
+Partial Module RENVEVIAGraphFunctions
 
     Public Function BuildPvSSeries_SinglePump_SystemCurve(ByVal Instruction As RENVEVIAGraphInstruction_PumpvSystem, ByVal PumpTag As Integer) As List(Of RENVEVIASeries)
 
@@ -35,7 +35,7 @@ Partial Module AFTGraphFunctions
                                 vbCr & vbTab & FlowParameterText(Instruction.FlowType, 0) & " in " & Instruction.FlowUnits)
 
             'Get pump data at the selected Pump Tag
-            Dim PipeData As GraphData_Form.JctInfo = Instruction.GetPumpData(PumpTag)
+            Dim PipeData As GraphDataForm.JctInfo = Instruction.GetPumpData(PumpTag)
             'Get the Pump station data in case this is a pump station.
             Dim pumpstationdata As GlobalDeclarations.PumpStationClass = Instruction.GetPumpStationData(PumpTag)
 

@@ -1,6 +1,6 @@
 Imports CodeBase.RENVEVIAGraphFunctions.RENVEVIAGraphInstruction_PumpvSystem
 
-Partial Module AFTGraphFunctions
+Partial Module RENVEVIAGraphFunctions
 #Region "Pump v System Curve Section"
     ''' <summary>
     ''' Builds the system curve for several pumps in series or parallel by fixing pump flows at

@@ -1,6 +1,6 @@
 Option Explicit On
 
-Partial Module AFTGraphFunctions
+Partial Module RENVEVIAGraphFunctions
 
     ''' <summary>
     ''' Builds one pump curve series per pump that needs one, plus corrected series when asked.

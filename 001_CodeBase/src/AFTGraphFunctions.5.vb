@@ -3,7 +3,7 @@ Option Explicit On
 
 Imports System.Text
 
-Partial Module AFTGraphFunctions
+Partial Module RENVEVIAGraphFunctions
 
 
 
@@ -347,8 +347,8 @@ Partial Module AFTGraphFunctions
 
     ' Series indices 3 and 4 must match where the two operating-point series sit in PvSSeriesList.
     ' Reordering the Add calls below would point these records at the wrong series.
-    FORMGraph.MSPRecords.Add(New Graph_UC.SeriesAndPointIndex(3, 0, BleedOperatingPoint.Y))
-    FORMGraph.MSPRecords.Add(New Graph_UC.SeriesAndPointIndex(4, 0, DischargeOperatingPoint.Y))
+    FORMGraph.MSPRecords.Add(New GraphForm.SeriesAndPointIndex(3, 0, BleedOperatingPoint.Y))
+    FORMGraph.MSPRecords.Add(New GraphForm.SeriesAndPointIndex(4, 0, DischargeOperatingPoint.Y))
 
     PvSSeriesList.Add(BleedHeadSeries)
     ' The list order is bleed, bleed-open discharge, bleed-closed discharge. The last two are

@@ -1,7 +1,7 @@
 Imports DevExpress.XtraCharts
 Imports Northwoods.Go
 
-Partial Module AFTGraphFunctions
+Partial Module RENVEVIAGraphFunctions
 
     'This is a simple class used just to store Profile Series raw data so the BuildProfileSeries is broken into 2 functions, one which finds data and one which process it
     Private Class ProfileSeriesRawData

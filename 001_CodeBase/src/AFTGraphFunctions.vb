@@ -14,7 +14,7 @@ Imports System.Reflection
 Imports DevExpress.XtraEditors
 Imports DevExpress
 
-Partial Module AFTGraphFunctions
+Partial Module RENVEVIAGraphFunctions
     ''' <summary>
     ''' Evaluated once when the module is first used: "Pump" for app numbers 1 and 9,
     ''' "Compressor/Fan" otherwise.
@@ -25,7 +25,6 @@ Partial Module AFTGraphFunctions
     ''' name is plotted once per parameter, across devices, flow paths and linked parameters.
     ''' </summary>
     Dim DesignAlertNamePlotted As New List(Of String)
-    Dim JunctionLabels As Hashtable
 
 #Region "Standard Graph Data Functions"
     Public Function BuildAFTGraphDataFromInstruction(ByVal Instruction As RENVEVIAGraphInstruction) As List(Of RENVEVIAGraphData)

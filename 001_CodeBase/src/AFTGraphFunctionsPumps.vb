@@ -1,6 +1,6 @@
 Imports CodeBase.GlobalDeclarations
 
-Partial Module AFTGraphFunctions
+Partial Module RENVEVIAGraphFunctions
 
 #Region "Pump Graphs"
 

@@ -547,6 +547,17 @@ Partial Module ASMEMod97
         Return 572.54459862746 + Sqrt((PLocal - 13.91883977887) / 0.0010192970039326)
 
     End Function
+    'TLocal - temperature in K
+    Private Function GetP23Boundary(ByRef TLocal As Double) As Double
+        If EXE_Mode Then
+            On Error Resume Next
+        End If
+
+        ' The B23 boundary line as GetT23Boundary inverts it, giving pressure in MPa from
+        ' temperature in K: 623.15 K gives about 16.529 MPa and 863.15 K about 100 MPa.
+        Return 13.91883977887 + 0.0010192970039326 * (TLocal - 572.54459862746) ^ 2
+
+    End Function
 #Region "IAPWS-IF97 SUBROUTINE: IterateToGetPsatTsat"
     'XXXX   Rewrote the iterative procedure in terms of the temperature
     '       because this equation set is now based on the temperature

@@ -511,6 +511,67 @@ Partial Module ASMEMod97
         End Select
         GetPhiDeltaTau = CalculatedValue
     End Function
+    Private Function GetGammaPiPi(ByRef CurrentRegion As Integer, _
+      ByRef PiVal As Double, ByRef TauVal As Double, _
+      Optional ByRef ResidualOnly As Boolean = False) As Double
+        '   This function returns the second derivitive of the Gibbs function with respect to PiVal
+        'Local Variables
+        Dim Index As Integer
+        Dim SumExpression1 As Double
+        Dim SumExpression2 As Double
+        Dim CalculatedValue As Double
+
+        Select Case CurrentRegion
+            Case 1
+                ' Differentiating (7.1 - PiVal)^(I-1) again brings a second minus sign, so the
+                ' terms are added.
+                SumExpression1 = 0.0#
+                For Index = 1 To NumInterpValues
+                    SumExpression1 = SumExpression1 + SmallN(Index) * CapI(Index) * (CapI(Index) - 1) * (7.1 - PiVal) ^ (CapI(Index) - 2) * (TauVal - 1.222) ^ CapJ(Index)
+                Next
+                CalculatedValue = SumExpression1
+
+            Case 2, 5
+                ' The ideal part 1/PiVal of GetGammaPi differentiates to -1/PiVal^2.
+                SumExpression1 = -1.0# / PiVal ^ 2
+                SumExpression2 = 0.0#
+                For Index = 1 To NumInterpValues
+                    If CurrentRegion = 2 Then
+                        SumExpression2 = SumExpression2 + SmallN(Index) * CapI(Index) * (CapI(Index) - 1) * PiVal ^ (CapI(Index) - 2) * (TauVal - 0.5) ^ CapJ(Index)
+                    Else
+                        SumExpression2 = SumExpression2 + SmallN(Index) * CapI(Index) * (CapI(Index) - 1) * PiVal ^ (CapI(Index) - 2) * TauVal ^ CapJ(Index)
+                    End If
+                Next
+                If ResidualOnly Then
+                    CalculatedValue = SumExpression2
+                Else
+                    CalculatedValue = SumExpression1 + SumExpression2
+                End If
+
+        End Select
+        GetGammaPiPi = CalculatedValue
+    End Function
+    Private Function GetPhiDeltaDelta(ByRef CurrentRegion As Integer, _
+      ByRef TauVal As Double, ByRef DeltaVal As Double) As Double
+        '   This function returns the second derivitive of the phi with respect to DeltaVal
+        'Local Variables
+        Dim Index As Integer
+        Dim SumExpression1 As Double
+        Dim CalculatedValue As Double
+
+        Select Case CurrentRegion
+            Case 3
+                ' The n1/DeltaVal term of GetPhiDelta differentiates to -n1/DeltaVal^2.
+                SumExpression1 = -SmallN(1) / DeltaVal ^ 2
+                For Index = 2 To NumInterpValues
+                    SumExpression1 = SumExpression1 + SmallN(Index) * CapI(Index) * (CapI(Index) - 1) * _
+                        DeltaVal ^ (CapI(Index) - 2) * TauVal ^ CapJ(Index)
+                Next
+                CalculatedValue = SumExpression1
+
+        End Select
+        GetPhiDeltaDelta = CalculatedValue
+    End Function
     Private Function GetASME97PropertyResults(ByRef Index As Integer, ByRef stateSaturation As Integer, _
                                               ByRef Region As Integer, ByRef PVal As Double, _
                                               ByRef TVal As Double, ByRef Dval As Double, _

@@ -25,16 +25,6 @@ Partial Class AS_SolutionMethodUC
         Special
     End Enum
 
-    Private Enum grdAdvancedEnum
-        grdAdvHeader
-        grdAdvCheckResRelax
-        grdAdvResRelTol
-        grdAdvDisableMassBal
-        grdAdvDisableEnergyBal
-        grdAdvDisableEnthalpyMatch
-        grdAdvUseImprovedStagStatic
-        grdAdvMinPressure
-    End Enum
 #End Region
 
 #Region "Toolbar Buttons"

@@ -5,51 +5,6 @@ Imports VB = Microsoft.VisualBasic
 
 Partial Public Class AdvOptCtrl
     Inherits System.Windows.Forms.Form
-    Public Cancelled As Boolean
-
-    Dim LoadGA As Boolean
-    Dim LoadGradient As Boolean
-    Dim LoadGradientDiscrete As Boolean
-    Dim LoadContinuousPenalty As Boolean
-
-    Dim LoadFlag As Boolean
-
-    Public WithEvents _FRM_TabFolder_0 As System.Windows.Forms.Panel
-    Public WithEvents CMB_DiscretesAroundPenalty As AFTComboBox
-    Public WithEvents TXT_PenaltyParameterMultiplier As System.Windows.Forms.TextBox
-    Public WithEvents TXT_InitialPenaltyMultiplier As System.Windows.Forms.TextBox
-    Public WithEvents TXT_MaxBranchAndBoundDesignVars As System.Windows.Forms.TextBox
-    Public WithEvents TXT_ConstraintTolScaleFactor As System.Windows.Forms.TextBox
-    Public WithEvents TXT_ConstraintScaleFactor As System.Windows.Forms.TextBox
-    Public WithEvents TXT_ObjScaledValue As System.Windows.Forms.TextBox
-    Public WithEvents TXT_ConsecutiveSubIterations As System.Windows.Forms.TextBox
-    Public WithEvents TXT_MaxSubIterations As System.Windows.Forms.TextBox
-    Public WithEvents TXT_ConsecutiveIterations As System.Windows.Forms.TextBox
-    Public WithEvents TXT_MaxIterations As System.Windows.Forms.TextBox
-    Public WithEvents TXT_AbsoluteObjConvergence As System.Windows.Forms.TextBox
-    Public WithEvents TXT_RelativeObjConvergence As System.Windows.Forms.TextBox
-    Public WithEvents TXT_AbsoluteFiniteDifference As System.Windows.Forms.TextBox
-    Public WithEvents TXT_RelativeFiniteDifference As System.Windows.Forms.TextBox
-    Public WithEvents _FRM_TabFolder_1 As System.Windows.Forms.Panel
-    Public WithEvents TXT_Generations As System.Windows.Forms.TextBox
-    Public WithEvents TXT_GenerationsConsecutive As System.Windows.Forms.TextBox
-    Public WithEvents TXT_GABonusFactor As System.Windows.Forms.TextBox
-    Public WithEvents TXT_GAPenaltyFactor As System.Windows.Forms.TextBox
-    Public WithEvents TXT_GAMutationRate As System.Windows.Forms.TextBox
-    Public WithEvents TXT_GACrossoverRate As System.Windows.Forms.TextBox
-    Public WithEvents TXT_GARandomNumberSeed As System.Windows.Forms.TextBox
-    Friend WithEvents OPT_GAPopulation1 As System.Windows.Forms.RadioButton
-    Friend WithEvents OPT_GAPopulation0 As System.Windows.Forms.RadioButton
-    Public WithEvents TXT_GAPopulation As System.Windows.Forms.TextBox
-    Public WithEvents CMB_GANumDiscreteAboveOptimum As AFTComboBox
-    Public WithEvents TXT_GAPopulationMultiplier As System.Windows.Forms.TextBox
-    Public WithEvents TXT_ActiveConstraintTol As System.Windows.Forms.TextBox
-    Public WithEvents TXT_ViolatedConstraintTol As System.Windows.Forms.TextBox
-    Public WithEvents CMB_DebugSeparator As AFTComboBox
-    Public WithEvents CMB_IPRINT As AFTComboBox
-    Public WithEvents LBL_Description As System.Windows.Forms.Label
-    Friend WithEvents CHK_TextDebug As System.Windows.Forms.CheckBox
-    Friend WithEvents CHK_IPRINT As System.Windows.Forms.CheckBox
     Private Function DataOK() As Boolean
         Dim ErrorFound As Boolean
         ErrorFound = False

@@ -8,7 +8,7 @@ Imports Northwoods.Go
 Friend Class AnnotationMgr_Form
 	Inherits System.Windows.Forms.Form
 
-	Private SelectedDynArray As DynamicArray
+	Private SelectedDynArray As CDynArray
 	Friend CurrentLayerRow As Workspace_Layers_DS.LayerRow
 
 	Dim LoadFlag As Boolean = False
@@ -62,7 +62,7 @@ Friend Class AnnotationMgr_Form
 		Dim n As Integer
 		With ComponentData.AnnotationMgr
 			For n = OPN To nn
-                Dim tAnnot As Annotation = .Item(n)
+                Dim tAnnot As CAnnotation = .Item(n)
 
 				Dim newnode As TreeListNode = TreeList_Annotations.Nodes.Add()
                 Dim rRow As Workspace_Layers_DS.LayerObjectRow = Workspace_Layers_Module.WorkspaceLayersDS.LayerObject.FindByLayerIDLayerObjectTypeLayerObjectTag(CurrentLayerRow.LayerID, Workspace_Layers_DS.eLayerObjectType.Annotation, tAnnot.ID)
@@ -88,12 +88,12 @@ Friend Class AnnotationMgr_Form
 
 				' Anchor types other than these three leave the cell empty.
 				Select Case tAnnot.AnchorType
-					Case Annotation.AnnotationAnchorTypeEnum.Workspace
+					Case AnchorTypeEnums.AtNone
 						newnode.SetValue(cl_Anchor, "Workspace")
-					Case Annotation.AnnotationAnchorTypeEnum.Pipe
-						newnode.SetValue(cl_Anchor, "P" & ToSTR(tAnnot.AnchorObjectTag))
-					Case Annotation.AnnotationAnchorTypeEnum.Junction
-						newnode.SetValue(cl_Anchor, "J" & ToSTR(tAnnot.AnchorObjectTag))
+					Case AnchorTypeEnums.AtPipe
+						newnode.SetValue(cl_Anchor, "P" & ToSTR(tAnnot.AnchorObjTag))
+					Case AnchorTypeEnums.AtJunction
+						newnode.SetValue(cl_Anchor, "J" & ToSTR(tAnnot.AnchorObjTag))
 				End Select
 
                 If tAnnot.Text Is Nothing Then tAnnot.Text = ""
@@ -246,7 +246,7 @@ ProcError:
 
 	Public Sub EditAnnotation(ID As Integer)
 
-		Dim tAnnot As Annotation = ComponentData.AnnotationMgr.GetAnnotationByID(ID)
+		Dim tAnnot As CAnnotation = ComponentData.AnnotationMgr.GetAnnotationByID(ID)
 
 		If tAnnot Is Nothing Then
 			Exit Sub
@@ -263,7 +263,7 @@ ProcError:
 
 	Public Sub DeleteAnnotation(ID As Integer)
 
-		Dim tAnnot As Annotation = ComponentData.AnnotationMgr.GetAnnotationByID(ID)
+		Dim tAnnot As CAnnotation = ComponentData.AnnotationMgr.GetAnnotationByID(ID)
 
 		If tAnnot Is Nothing Then
 			MsgBox("AnnotationID=" & ID & " For some rason cannot be found! Please contact program author if this occurs!")

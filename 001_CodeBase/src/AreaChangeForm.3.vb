@@ -3,6 +3,52 @@ Partial Friend Class AreaChangeForm
     Inherits System.Windows.Forms.Form
     Implements JUNCTION.iCommonJunctionForm
 
+    ' Magnitude checks of CheckParameterMagnitude (GlobalMod.magnitudeValueTypeEnum).
+    Private Const MAG_PositiveOrZero As Integer = magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo
+    Private Const MAG_Positive As Integer = magnitudeValueTypeEnum.magnitudeGreaterThan
+    Private Const MAG_None As Integer = magnitudeValueTypeEnum.magnitudeNoMaximum
+
+    ' Connected pipe slots of PipeNumber.
+    Private Const UPSTREAM_PIPE As Integer = 1
+    Private Const DOWNSTREAM_PIPE As Integer = 2
+
+    ' Area change geometry (JAreaChange.ACType), the Tag values of the OPT_Type buttons.
+    Private Enum AreaChangeTypeEnum
+        actypeConical = 0
+        actypeAbrupt = 1
+        actypeUser = 2
+    End Enum
+
+    ' JAreaChange.Transition: 1 expansion, 2 contraction, 0 not known.
+    Private Enum AreaTransitionEnum
+        transUndefined = 0
+        transExpansion = 1
+        transContraction = 2
+    End Enum
+
+    Private Enum JctTransitionEnum
+        jcttransNull = 0
+        jcttransExpansion = 1
+        jcttransContraction = 2
+    End Enum
+
+    ' Cost levels of OptimizeFlag (GlobalMod.optlevelEnum) as TransferOptimizationData stores them.
+    Private Enum JCTCOSTEnum
+        jcNoCost = optlevelEnum.optlevelNone
+        jcCostReportOnly = optlevelEnum.optlevelCostReportOnly
+        jcDesirable = optlevelEnum.optlevelCostInObjective
+    End Enum
+
+    ' Pipe geometries (PipeObj.Geometry, GlobalMod.PipeGeomEnum). The transition pieces have no
+    ' pipe geometry here, so they take values no pipe holds.
+    Private Enum GeometryTypes
+        geomTypeRoundCyl = PipeGeomEnum.pipeGeomCylindrical
+        geomTypeEllipseCyl = PipeGeomEnum.pipeGeomNonCylinder
+        geomTypeRectCyl = PipeGeomEnum.pipeGeomRectangular
+        geomTypeRoundToRoundTrans = PipeGeomEnum.pipeGeomLast + 1
+        geomTypeRoundToRectTrans = PipeGeomEnum.pipeGeomLast + 2
+    End Enum
+
 
 #Region "Save Design Alert Stuff"
 #End Region

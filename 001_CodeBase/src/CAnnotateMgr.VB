@@ -77,6 +77,29 @@ Friend Class CAnnotateMgr
             Return 0
         End Get
     End Property
+    Public ReadOnly Property Item(ByVal Index As Int32) As CAnnotation
+        Get
+            Return Annotation(Index)
+        End Get
+    End Property
+
+    ''' <summary>The annotation whose ID is ID, or Nothing.</summary>
+    Public Function GetAnnotationByID(ByVal ID As Int32) As CAnnotation
+        For i As Int32 = 1 To mvarNumAnnotations
+            If mvarAnnotate(i).ID = ID Then Return mvarAnnotate(i)
+        Next
+        Return Nothing
+    End Function
+
+    ''' <summary>The highest annotation ID in use, 0 when there is none.</summary>
+    Public Function GetMaxID() As Int32
+        Dim MaxID As Int32 = 0
+        For i As Int32 = 1 To mvarNumAnnotations
+            If mvarAnnotate(i).ID > MaxID Then MaxID = mvarAnnotate(i).ID
+        Next
+        Return MaxID
+    End Function
+
     Public ReadOnly Property NumAnnotations() As Int32
         Get
 
@@ -181,10 +204,10 @@ Friend Class CAnnotateMgr
         dlg.ParentFormType = annot.AFTAnnotation.OwnerForm
 
         Select Case OwnerForm
-            Case AppFormType.Workspace
+            Case AnnotationOwnerEnum.ownerWorkspace
                 dlg.ShowAnnotation(FORMWorkspace.DiagramWS, annot)
                 dlg.ShowDialog()
-            Case AppFormType.VisualResults
+            Case AnnotationOwnerEnum.ownerVisualReport
                 dlg.ShowAnnotation(FORMVisual.DiagramVR, annot)
                 dlg.ShowDialog()
         End Select

@@ -1697,7 +1697,7 @@ ErrHandler:
                 ' manager's table. A set from another manager therefore has to come from one
                 ' built with the same SetType, or the row will map to a different type ID or
                 ' fall outside the table.
-                If IsValidConstraint(ObjType, mvarConstraintType(.ConstraintTypeIndex(j))) Then
+                If IsValidConstraint(ObjType, mvarConstraintType(.ConstraintIndex(j))) Then
                     IsRelevantConstraintSet = True
                     Exit Function
                 End If
@@ -1729,8 +1729,8 @@ ErrHandler:
                     ' Each parameter is rebuilt from its type ID, name, value and units rather
                     ' than its row index. This is because AddConstraintParam on the target set
                     ' resolves the type against the target's own table.
-                    ConstraintType = Me.ConstraintType(.ConstraintTypeIndex(ParamIndexTemp))
-                    ParamName = ConstraintTypeName(.ConstraintTypeIndex(ParamIndexTemp))
+                    ConstraintType = Me.ConstraintType(.ConstraintIndex(ParamIndexTemp))
+                    ParamName = ConstraintTypeName(.ConstraintIndex(ParamIndexTemp))
                     ParamValue = .ConstraintValue(ParamIndexTemp)
                     ParamUnits = .ConstraintUnits(ParamIndexTemp)
                     NewParamIndex = OtherConstraintManager.ConstraintSet(i).AddConstraintParam(ConstraintType, ParamName, ParamValue, ParamUnits)
@@ -1772,8 +1772,8 @@ ErrHandler:
                     ' been initialised with the same SetType. If the other table is longer,
                     ' the lookup returns type 0 and a missing name, which are then passed to
                     ' AddConstraintParam.
-                    ConstraintType = Me.ConstraintType(.ConstraintTypeIndex(OtherParamIndex))
-                    ParamName = ConstraintTypeName(.ConstraintTypeIndex(OtherParamIndex))
+                    ConstraintType = Me.ConstraintType(.ConstraintIndex(OtherParamIndex))
+                    ParamName = ConstraintTypeName(.ConstraintIndex(OtherParamIndex))
                     ParamValue = .ConstraintValue(OtherParamIndex)
                     ParamUnits = .ConstraintUnits(OtherParamIndex)
                     NewParamIndex = mvarConstraintSet(i).AddConstraintParam(ConstraintType, ParamName, ParamValue, ParamUnits)

@@ -9,6 +9,15 @@ Friend Class CCostItem
         kbaseQualifierRangeSet
     End Enum
 
+    ''' <summary>
+    ''' How a junction cost uses its size table (TableUsage), as tableUsageEnum numbers it.
+    ''' </summary>
+    Public Enum tblusageEnum
+        tblusageNone = tableUsageEnum.tableUsageNone
+        tblusageJctMultiplierTable = tableUsageEnum.tableUsageMultiplier
+        tblusageJctCostTable = tableUsageEnum.tableUsageCost
+    End Enum
+
     Public Index As Integer     'Index of CostItem within the Cost Group
 
     Public GroupIndex As Integer    'Index of Parent Group for this Item

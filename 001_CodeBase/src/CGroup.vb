@@ -403,6 +403,14 @@ Friend Class CGroup
         End Get
 
     End Property
+    ''' <summary>
+    ''' The i-th pipe's registry index under the name the sizing code uses; the same as PipeIndex.
+    ''' </summary>
+    Public ReadOnly Property Item(ByVal Index As Integer) As Integer
+        Get
+            Item = PipeIndex(Index)
+        End Get
+    End Property
     Public ReadOnly Property JctIndex(ByVal Index As Integer) As Integer
         Get
             If Index > 0 And Index <= mvarNumJcts Then

@@ -678,6 +678,15 @@ kNextGroup:
         End Get
     End Property
 
+    ''' <summary>
+    ''' The group in slot Index under the name the scenario and sizing code use; the same as Group.
+    ''' </summary>
+    Public ReadOnly Property Item(ByVal Index As Integer) As CGroup
+        Get
+            Item = Group(Index)
+        End Get
+    End Property
+
     Public ReadOnly Property NumGroups() As Integer
         Get
             NumGroups = mvarNumGroups

@@ -6,6 +6,9 @@ Imports System.Math
 ''' the solver values are reset whenever the matching input value changes.
 ''' </summary>
 Friend Class CHTResistance
+    ' Class name given to the error handler.
+    Private Const MOD_NAME As String = "CHTResistance"
+
     Public ResistanceType As Integer
     Public Applied As Integer
     Private mvarThickness As Single

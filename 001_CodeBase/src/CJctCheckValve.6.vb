@@ -336,6 +336,175 @@ Partial Friend Class CJctCheckValve
     End Sub
 
     ''' <summary>
+    ''' The loss data against disk angle used by the dynamic valve model.
+    ''' </summary>
+    Public ReadOnly Property ValveLossVsTheta() As CRawDataSet
+        Get
+            ValveLossVsTheta = mvarValveLossVsTheta
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' Writes the fields in the order ParseJctTypeData reads them, each with a leading comma.
+    ''' CustomJctDataOnly leaves out the sizing, constraint, cost and transient data, as the reader
+    ''' skips them under the same flag. Text fields pass through RemoveFluidComma.
+    ''' </summary>
+    Public Function BuildJctTypeData(Optional ByRef CustomJctDataOnly As Boolean = False) As String
+        Dim sb As New System.Text.StringBuilder
+        Dim i As Integer
+
+        If EXE_Mode Then On Error Resume Next
+
+        sb.Append("," & CDecimalWrite(ToSTR(LossType)))
+        sb.Append("," & CDecimalWrite(ToSTR(PressureType)))
+        sb.Append("," & Trim(PressureUnits))
+        sb.Append("," & CDecimalWrite(ToSTR(FlowType)))
+        sb.Append("," & Trim(FlowUnits))
+        sb.Append("," & CDecimalWrite(ToSTR(MaxGraphX)))
+        sb.Append("," & CDecimalWrite(ToSTR(CurveFitType)))
+        sb.Append("," & CDecimalWrite(ToSTR(NumCurveFitConsts)))
+        For i = 0 To NumCurveFitConsts - 1
+            sb.Append("," & CDecimalWrite(ToSTR(mvarCurveFitConstant(i))))
+        Next i
+        sb.Append("," & CDecimalWrite(ToSTR(ValveState)))
+        sb.Append("," & CDecimalWrite(ToSTR(RestrictedArea)))
+        sb.Append("," & Trim(RestrictedAreaUnits))
+        sb.Append("," & CDecimalWrite(ToSTR(LossValueUser)))
+        sb.Append("," & CDecimalWrite(ToSTR(BaseAreaType)))
+        sb.Append("," & CDecimalWrite(ToSTR(BaseAreaValue)))
+        sb.Append("," & Trim(BaseAreaUnits))
+        sb.Append("," & mvarLossMultipliers.BuildDataSetData(True))
+
+        If Not CustomJctDataOnly Then
+            sb.Append("," & CDecimalWrite(ToSTR(mvarOptimizeFlag)))
+            sb.Append("," & CDecimalWrite(ToSTR(mvarNumConstraints)))
+            For i = 1 To mvarNumConstraints
+                sb.Append("," & RemoveFluidComma(mvarConstraintName(i), "", True))
+            Next i
+            sb.Append("," & RemoveFluidComma(JctCostDBDesc, "", True))
+        End If
+
+        sb.Append("," & CDecimalWrite(ToSTR(DeltaPressureType)))
+        sb.Append("," & CDecimalWrite(ToSTR(DeltaPressure)))
+        sb.Append("," & Trim(DeltaPressureUnits))
+        sb.Append("," & CDecimalWrite(ToSTR(FD)))
+        sb.Append("," & CDecimalWrite(ToSTR(FL)))
+        sb.Append("," & CDecimalWrite(ToSTR(ID)))
+        sb.Append("," & Trim(IDUnits))
+
+        If Not CustomJctDataOnly Then
+            sb.Append("," & CDecimalWrite(ToSTR(PctDependentValues)))
+            sb.Append("," & CDecimalWrite(ToSTR(TransientSpecialCondition)))
+            sb.Append("," & mvarTransientData(0).BuildDataSetData(True))
+            sb.Append("," & mvarTransientData(1).BuildDataSetData(True))
+            sb.Append("," & CDecimalWrite(ToSTR(CloseVelocity)))
+            sb.Append("," & Trim(CloseVelocityUnits))
+        End If
+
+        sb.Append("," & CDecimalWrite(ToSTR(CInt(RefDensityType))))
+        sb.Append("," & CDecimalWrite(ToSTR(RefDensityUserValue)))
+        sb.Append("," & Trim(RefDensityUserUnits))
+        sb.Append("," & CDecimalWrite(ToSTR(AllowOpenInTransient)))
+        sb.Append("," & CDecimalWrite(ToSTR(ValveInertiaModel)))
+        sb.Append("," & CDecimalWrite(ToSTR(DiskInertiaUser)))
+        sb.Append("," & Trim(DiskInertiaUserUnits))
+        sb.Append("," & CDecimalWrite(ToSTR(LengthToCGUser)))
+        sb.Append("," & Trim(LengthToCGUserUnits))
+        sb.Append("," & CDecimalWrite(ToSTR(DiskAreaUser)))
+        sb.Append("," & Trim(DiskAreaUserUnits))
+        sb.Append("," & CDecimalWrite(ToSTR(DiskWeightUser)))
+        sb.Append("," & Trim(DiskWeightUserUnits))
+        sb.Append("," & CDecimalWrite(ToSTR(SpringConstantUser)))
+        sb.Append("," & Trim(SpringConstantUserUnits))
+        sb.Append("," & CDecimalWrite(ToSTR(ValveClosedTorqueUser)))
+        sb.Append("," & Trim(ValveClosedTorqueUserUnits))
+        sb.Append("," & CDecimalWrite(ToSTR(ThetaMin)))
+        sb.Append("," & CDecimalWrite(ToSTR(ThetaMax)))
+        sb.Append("," & mvarValveLossVsTheta.BuildDataSetData(True))
+        sb.Append("," & CDecimalWrite(ToSTR(DynamicPerformanceType)))
+        sb.Append("," & CDecimalWrite(ToSTR(ValveOrientationType)))
+        sb.Append("," & CDecimalWrite(ToSTR(ValveOrientationAngle)))
+
+        BuildJctTypeData = sb.ToString()
+    End Function
+
+    ''' <summary>
+    ''' Walks the scenario and parent strings side by side in the BuildJctTypeData field order and
+    ''' appends each merged field. Counted lists (curve constants, constraints) take their length
+    ''' from the merged count field, and the data sets go through the scenario manager. ActionType 3
+    ''' compares custom data only, so the fields the custom form leaves out are skipped.
+    ''' </summary>
+    Public Function BuildJctTypeScenarioData(ByRef ActionType As Integer, ByRef IPos As Integer, ByRef ScenarioString As String, ByRef NumScenarioPipes As Integer, ByRef ParentPos As Integer, ByRef ParentString As String, ByRef NumParentPipes As Integer, ByRef SepType As Integer, ByRef JctTypeDataSource As datasourceEnum, Optional ByRef ScenarioName As String = "", Optional ByRef ScenarioAppNum As Integer = -1, Optional ByRef ScenarioDataVer As Integer = 0, Optional ByRef ParentAppNum As Integer = 0, Optional ByRef ParentDataVer As Integer = 0) As String
+        Dim OutputString As String
+        Dim Count As Integer
+        Dim DataSource As datasourceEnum
+
+        If EXE_Mode Then On Error Resume Next
+
+        OutputString = ""
+        If ScenarioAppNum < 0 Then
+            ScenarioDataVer = JctTypeVerNum
+            ParentDataVer = JctTypeVerNum
+        End If
+
+        ' Loss type to the curve fit type, then the constants counted by the next field.
+        CompareScenarioFields(ActionType, 8, 1, IPos, ScenarioString, ParentPos, ParentString, SepType, JctTypeDataSource, ScenarioName, OutputString, Count)
+        CompareScenarioFields(ActionType, Count, 9, IPos, ScenarioString, ParentPos, ParentString, SepType, JctTypeDataSource, ScenarioName, OutputString)
+        ' Valve state to the base area units, then the loss multipliers.
+        CompareScenarioFields(ActionType, 7, 30, IPos, ScenarioString, ParentPos, ParentString, SepType, JctTypeDataSource, ScenarioName, OutputString)
+        OutputString = OutputString & COMPDATA.ScenarioMgr.BuildRawDataScenarioData(ActionType, IPos, ScenarioString, ParentPos, ParentString, SepType, DataSource, JctTypeDataSource, ScenarioName)
+
+        If ActionType <> 3 Then
+            ' Sizing level and the constraints counted by the next field, then the cost database.
+            CompareScenarioFields(ActionType, 2, 40, IPos, ScenarioString, ParentPos, ParentString, SepType, JctTypeDataSource, ScenarioName, OutputString, Count)
+            CompareScenarioFields(ActionType, Count, 42, IPos, ScenarioString, ParentPos, ParentString, SepType, JctTypeDataSource, ScenarioName, OutputString)
+            CompareScenarioFields(ActionType, 1, 60, IPos, ScenarioString, ParentPos, ParentString, SepType, JctTypeDataSource, ScenarioName, OutputString)
+        End If
+
+        ' Reopening delta pressure, FD, FL and the diameter.
+        CompareScenarioFields(ActionType, 7, 61, IPos, ScenarioString, ParentPos, ParentString, SepType, JctTypeDataSource, ScenarioName, OutputString)
+
+        If ActionType <> 3 Then
+            CompareScenarioFields(ActionType, 2, 70, IPos, ScenarioString, ParentPos, ParentString, SepType, JctTypeDataSource, ScenarioName, OutputString)
+            OutputString = OutputString & COMPDATA.ScenarioMgr.BuildRawDataScenarioData(ActionType, IPos, ScenarioString, ParentPos, ParentString, SepType, DataSource, JctTypeDataSource, ScenarioName)
+            OutputString = OutputString & COMPDATA.ScenarioMgr.BuildRawDataScenarioData(ActionType, IPos, ScenarioString, ParentPos, ParentString, SepType, DataSource, JctTypeDataSource, ScenarioName)
+            CompareScenarioFields(ActionType, 2, 74, IPos, ScenarioString, ParentPos, ParentString, SepType, JctTypeDataSource, ScenarioName, OutputString)
+        End If
+
+        ' Reference density to the angle limits, the loss against angle, then the last three fields.
+        CompareScenarioFields(ActionType, 19, 80, IPos, ScenarioString, ParentPos, ParentString, SepType, JctTypeDataSource, ScenarioName, OutputString)
+        OutputString = OutputString & COMPDATA.ScenarioMgr.BuildRawDataScenarioData(ActionType, IPos, ScenarioString, ParentPos, ParentString, SepType, DataSource, JctTypeDataSource, ScenarioName)
+        CompareScenarioFields(ActionType, 3, 100, IPos, ScenarioString, ParentPos, ParentString, SepType, JctTypeDataSource, ScenarioName, OutputString)
+
+        BuildJctTypeScenarioData = OutputString
+    End Function
+
+    ''' <summary>
+    ''' Compares NumFields plain fields of the scenario and parent strings into OutputString; the
+    ''' last merged value comes back through LastValue (used where a count precedes a list).
+    ''' </summary>
+    Private Sub CompareScenarioFields(ByVal ActionType As Integer, ByVal NumFields As Integer, ByVal FirstSlot As Integer, ByRef IPos As Integer, ByRef ScenarioString As String, ByRef ParentPos As Integer, ByRef ParentString As String, ByRef SepType As Integer, ByRef JctTypeDataSource As datasourceEnum, ByRef ScenarioName As String, ByRef OutputString As String, Optional ByRef LastValue As Integer = 0)
+        Dim j As Integer
+        Dim String1 As String
+        Dim String2 As String
+        Dim CompareResult As Integer
+        Dim ParentCompareResult As Integer
+        Dim DataSource As datasourceEnum
+
+        For j = 1 To NumFields
+            GetStringData(ScenarioString, IPos, SepType, String1, CompareResult, True)
+            GetStringData(ParentString, ParentPos, SepType, String2, ParentCompareResult, True)
+            CompareDataString(ActionType, OutputString, String1, String2, DataSource, JctTypeDataSource, CompareResult, ParentCompareResult, 0)
+            If ActionType = 4 And DataSource = datasourceEnum.datasourceScenario Then SetDataOrigin(FirstSlot + j - 1, ScenarioName)
+            If Len(String1) > 0 Then
+                LastValue = CInteger(String1, False)
+            Else
+                LastValue = CInteger(String2, False)
+            End If
+        Next j
+    End Sub
+
+    ''' <summary>
     ''' TerminateObject True releases the set. Otherwise rows are cleared and the units reset to
     ''' "None" for Y groups 1-8.
     ''' </summary>

@@ -173,6 +173,11 @@ Partial Friend Class CJctCheckValve
     Public SteadyTheta As Single 'Start Theta at beginning of the Transient Calc (Set each time a special condition is applied)
     Public PrevTheta As Single
     Public OldTheta As Single
+    ' Dynamic performance model of the valve (DynamicPerformanceType): 0 none, otherwise the index
+    ' chosen in the valve window's list.
+    Public Enum CheckValveDynamicPerformanceType
+        none = 0
+    End Enum
     Public DynamicPerformanceType As Integer
     Public DiaForDecel As Single
     Public SteadyVelForDecel As Single

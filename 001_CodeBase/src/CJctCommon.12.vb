@@ -150,7 +150,7 @@ Partial Friend Class CJctCommon
             ClearAllDesignAlerts()
             If CopyLevel < 4 Then
                 For I = 1 To .NumDesignAlerts 'don't copy alerts or title at Lcopylevel = 4
-                    AddDesignAlert(.DesignAlerts(I), .DesignAlertVersion(I), .DesignAlertObjType(I))
+                    AddDesignAlert(.DesignAlertSetID(I), .DesignAlertVersion(I), .DesignAlertObjType(I))
                 Next I
             End If
             If CopyLevel < 5 Then

@@ -48,6 +48,12 @@ Partial Friend Class CJctCommon
         If EXE_Mode Then On Error Resume Next
 
         ReturnDefined = JctType > 0 And Not mvarInternalType Is Nothing
+        ' The type's list of property lines is started afresh; the two checks below append to it.
+        If Not mvarInternalType Is Nothing Then
+            Dim ResetLine As Integer = -2
+            Dim NoText As String = ""
+            mvarInternalType.GetPropertyDefinedString(ResetLine, 0, False, NoText)
+        End If
         If ReturnDefined And Not IgnoreConnections Then ReturnDefined = mvarInternalType.JctConnectionsOK(Me)
         If ReturnDefined Then ReturnDefined = mvarInternalType.JctPropertiesOK(Me, AllowExtendedResults)
 
@@ -190,6 +196,271 @@ Partial Friend Class CJctCommon
         End If
         mvarNumberOfPipes = mvarNumberOfPipes - 1
         RemovePipe = 0
+    End Function
+
+    ''' <summary>
+    ''' Gives the junction a new tag without the pipe and event updates of Number: the tag register and
+    ''' the current scenario, with its children, take the new tag, and the caption is redrawn. Used where
+    ''' the connected pipes are renumbered by the caller (merging and duplicating models).
+    ''' </summary>
+    Public Sub UpdateTagOnly(ByVal vdata As Integer)
+        If EXE_Mode Then On Error Resume Next
+
+        Call JctTagRegister.ChangeTag(0, vdata, ScenarioMgr.CurrentPathName, JctIndex, JctType)
+        ScenarioMgr.Scenario(ScenarioMgr.CurrentNumber).ChangeScenarioJctPipe(objtypesEnum.objtypeJct, 0, vdata, mvarName, JctType)
+        ScenarioMgr.ChangeChildrenTags(1, ScenarioMgr.CurrentPathName, 0, vdata, mvarName, JctType)
+
+        GraphicsChange = True
+
+        mvarNumber = vdata
+        UpdateJctLabel(True)
+    End Sub
+
+    ''' <summary>
+    ''' Sizes the workspace icon from ImageSize, a percentage of 32 units; -1 takes the workspace
+    ''' preference. The icon keeps its centre.
+    ''' </summary>
+    Public Sub UpdateJctImageSize()
+        Dim SizePercent As Single
+        Dim aImageSize As Single
+        Dim OldCenter As PointF
+
+        If EXE_Mode Then On Error Resume Next
+
+        If mvarImageSize = -1 Then
+            SizePercent = WorkspacePref.JunctionIconSize
+        Else
+            SizePercent = mvarImageSize
+        End If
+        aImageSize = SizePercent / 100 * 32
+
+        With GoJunction.Image
+            OldCenter = .Center
+            .Size = New SizeF(aImageSize, aImageSize)
+            .Center = OldCenter
+        End With
+    End Sub
+
+    ''' <summary>
+    ''' Builds the junction's record in the field order ParseData reads: the common data, the
+    ''' numbered sections ending with -999, then the type's own data (which begins with its own
+    ''' comma). CustomJctDataOnly is passed to the type, which then writes only the fields a custom
+    ''' junction keeps. Notes are written as their length followed by the raw text, so commas in
+    ''' them survive.
+    ''' </summary>
+    Public Function BuildData(Optional ByVal CustomJctDataOnly As Boolean = False) As String
+        Dim sb As New System.Text.StringBuilder
+        Dim i As Integer
+
+        If EXE_Mode Then On Error Resume Next
+
+        sb.Append(CDecimalWrite(ToSTR(JctType)))
+        sb.Append("," & CDecimalWrite(ToSTR(mvarNumber)))
+        sb.Append("," & CDecimalWrite(ToSTR(JctDataAppNum)))
+        sb.Append("," & CDecimalWrite(ToSTR(JctDataVersion)))
+        sb.Append("," & Trim(mvarName))
+        sb.Append("," & CDecimalWrite(ToSTR(mvarNumberOfPipes)))
+        For i = 1 To mvarNumberOfPipes
+            sb.Append("," & CDecimalWrite(ToSTR(mvarPipeNumber(i))))
+        Next i
+        sb.Append("," & CDecimalWrite(ToSTR(CenterX)))
+        sb.Append("," & CDecimalWrite(ToSTR(CenterY)))
+        sb.Append("," & CDecimalWrite(ToSTR(mvarImageSize)))
+        sb.Append("," & CDecimalWrite(ToSTR(IconRotation)))
+        sb.Append("," & CDecimalWrite(ToSTR(IconIndex)))
+        sb.Append("," & CBooleanWrite(Defined))
+        sb.Append("," & CBooleanWrite(Locked))
+        sb.Append("," & CDecimalWrite(ToSTR(Elevation)))
+        sb.Append("," & CDecimalWrite(ToSTR(ElevationOut)))
+        sb.Append("," & Trim(ElevationUnits))
+        sb.Append("," & CDecimalWrite(ToSTR(SecondElevationUsed)))
+        sb.Append("," & CDecimalWrite(ToSTR(XActual)))
+        sb.Append("," & CDecimalWrite(ToSTR(YActual)))
+        sb.Append("," & CDecimalWrite(ToSTR(ZActual)))
+        sb.Append("," & Trim(ActualXYZUnits))
+        sb.Append("," & CDecimalWrite(ToSTR(DesignFactor)))
+        sb.Append("," & CDecimalWrite(ToSTR(InitialPressureType)))
+        sb.Append("," & CDecimalWrite(ToSTR(InitialPressure)))
+        sb.Append("," & Trim(InitialPressureUnits))
+        sb.Append("," & CDecimalWrite(ToSTR(InitialTemperature)))
+        sb.Append("," & Trim(InitialTemperatureUnits))
+        sb.Append("," & CDecimalWrite(ToSTR(NumInitialConcentrations)))
+        sb.Append("," & RemoveFluidComma(CustomName, "", True))
+        sb.Append("," & Trim(RawDataFileName))
+        sb.Append("," & CDecimalWrite(ToSTR(SpecialCondition)))
+        sb.Append("," & CDecimalWrite(ToSTR(ModelStatus)))
+        sb.Append("," & IIf(Len(JctClosedBy) > 0, JctClosedBy, "None"))
+        sb.Append("," & CDecimalWrite(ToSTR(WorkspaceID)))
+        sb.Append("," & CDecimalWrite(ToSTR(LabelX)))
+        sb.Append("," & CDecimalWrite(ToSTR(LabelY)))
+        sb.Append("," & CDecimalWrite(ToSTR(VRLabelX)))
+        sb.Append("," & CDecimalWrite(ToSTR(VRLabelY)))
+        sb.Append("," & CDecimalWrite(ToSTR(ShowNameNum)))
+        sb.Append("," & CDecimalWrite(ToSTR(ShowOnWorkspace)))
+        sb.Append("," & CDecimalWrite(ToSTR(ShowInModelData)))
+        sb.Append("," & CDecimalWrite(ToSTR(ShowInOutput)))
+        sb.Append("," & CDecimalWrite(ToSTR(ShowOnVR)))
+        sb.Append("," & CDecimalWrite(ToSTR(Len(Notes))))
+        sb.Append("," & Notes)
+
+        ' Section 1: the workspace label.
+        sb.Append(",1")
+        sb.Append("," & CBooleanWrite(WSLabelDefaultLocation))
+        sb.Append("," & Trim(WSLabelFontname))
+        sb.Append("," & CDecimalWrite(ToSTR(WSLabelFontSize)))
+        sb.Append("," & CDecimalWrite(ToSTR(WSLabelFontBold)))
+        sb.Append("," & CDecimalWrite(ToSTR(WSLabelFontItalic)))
+        If WSLabelColor.IsEmpty Then
+            sb.Append(",-1")
+        Else
+            sb.Append("," & CDecimalWrite(ToSTR(System.Drawing.ColorTranslator.ToOle(WSLabelColor))))
+        End If
+
+        ' Section 2: the parent junction type.
+        sb.Append(",2")
+        sb.Append("," & CDecimalWrite(ToSTR(KbaseComponentType)))
+
+        ' Section 3: cost databases, cost multipliers, maximum cost groups and service life.
+        sb.Append(",3")
+        sb.Append("," & CDecimalWrite(ToSTR(mvarNumCostDBsUsed)))
+        For i = 1 To mvarNumCostDBsUsed
+            sb.Append("," & RemoveFluidComma(mvarCostDBDesc(i), "", True))
+        Next i
+        If JctType = jctTypeEnum.jctTypeSectionValve Then
+            sb.Append("," & CDecimalWrite(ToSTR(mvarNumEnergyCostDBsUsed)))
+            For i = 1 To mvarNumEnergyCostDBsUsed
+                sb.Append("," & RemoveFluidComma(mvarEnergyCostDBDesc(i), "", True))
+            Next i
+        End If
+        sb.Append("," & CDecimalWrite(ToSTR(mvarNumCostMults)))
+        If mvarNumCostMults > 0 Then
+            sb.Append("," & IIf(Len(Trim(mvarCostMultUnits)) > 0, Trim(mvarCostMultUnits), "None"))
+            For i = 1 To mvarNumCostMults
+                sb.Append("," & CDecimalWrite(ToSTR(CInt(mvarCostMultType(i)))))
+                sb.Append("," & CDecimalWrite(ToSTR(mvarCostMultValue(i))))
+            Next i
+        End If
+        sb.Append("," & CDecimalWrite(ToSTR(mvarNumMaxCostGps)))
+        For i = 1 To mvarNumMaxCostGps
+            sb.Append("," & CDecimalWrite(ToSTR(CInt(mvarMaxCostGroupType(i)))))
+            sb.Append("," & RemoveFluidComma(mvarMaxCostGroupName(i), "", True))
+        Next i
+        sb.Append("," & CDecimalWrite(ToSTR(NumService)))
+        sb.Append("," & Trim(ServiceUnits))
+        sb.Append("," & CDecimalWrite(ToSTR(ServiceStart)))
+        sb.Append("," & CDecimalWrite(ToSTR(ServiceEnd)))
+
+        ' Section 4: transient data written to the output file.
+        sb.Append(",4")
+        sb.Append("," & CDecimalWrite(ToSTR(TransientOutput)))
+
+        ' Section 5: design alerts (set, version, object type).
+        sb.Append(",5")
+        sb.Append("," & CDecimalWrite(ToSTR(NumDesignAlerts)))
+        For i = 1 To NumDesignAlerts
+            sb.Append("," & CDecimalWrite(ToSTR(mvarDesignAlertSetID(i))))
+            sb.Append("," & CDecimalWrite(ToSTR(mvarDesignAlertVersion(i))))
+            sb.Append("," & CDecimalWrite(ToSTR(mvarDesignAlertObjType(i))))
+        Next i
+
+        sb.Append(",-999")
+
+        If Not mvarInternalType Is Nothing Then sb.Append(mvarInternalType.BuildJctTypeData(CustomJctDataOnly))
+
+        BuildData = sb.ToString()
+    End Function
+
+    ''' <summary>
+    ''' Width of the junction's workspace icon.
+    ''' </summary>
+    Public ReadOnly Property Width() As Single
+        Get
+            Width = CType(GoJunction.Image, Northwoods.Go.GoObject).Width
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' The caption shown on the workspace; the same as LabelText.
+    ''' </summary>
+    Public ReadOnly Property JctLabelText() As String
+        Get
+            JctLabelText = LabelText
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' Iterates the property lines that the last IsJctDefined left in the type's list (see the
+    ''' type's GetPropertyDefinedString); a junction with no type has none.
+    ''' </summary>
+    Public Sub GetPropertyDefinedString(ByRef PrevLineNumber As Integer, ByRef ReturnStatus As Integer, ByRef DefinitionOnly As Boolean, ByRef DefinedString As String)
+        If EXE_Mode Then On Error Resume Next
+
+        If mvarInternalType Is Nothing Then
+            PrevLineNumber = 0
+            DefinedString = ""
+        Else
+            mvarInternalType.GetPropertyDefinedString(PrevLineNumber, ReturnStatus, DefinitionOnly, DefinedString)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Lines of the junction's pop-up, from index 1 (index 0 unused), with the count in
+    ''' NumPopUpLines: the type name and name, the special condition, the elevation, the type's own
+    ''' lines, and with TypeFlag 1 or more the design alerts and notes.
+    ''' </summary>
+    Public Function FillPopUp(ByVal TypeFlag As GlobalMod.PopUpConstants) As Object
+        Dim MaxLines As Integer = 100
+        Dim PopUpText(MaxLines) As String
+        Dim TypeLines As Object
+        Dim i As Integer
+        Dim k As Integer
+
+        On Error Resume Next
+
+        k = 1
+        PopUpText(k) = JunctionTypeText(JctType) & " J" & ToSTR(mvarNumber)
+        If Len(mvarName) > 0 Then
+            k += 1
+            PopUpText(k) = "Name: " & mvarName
+        End If
+
+        If SpecialCondition <> 0 Then
+            k += 1
+            PopUpText(k) = "Special Condition: " & ToSTR(SpecialCondition)
+        End If
+
+        k += 1
+        If UnitsExist(ElevationUnits) Then
+            PopUpText(k) = "Elevation= " & ToSTR(Elevation) & " " & ElevationUnits
+        Else
+            PopUpText(k) = "Elevation= Unspecified"
+        End If
+
+        If Not mvarInternalType Is Nothing Then
+            TypeLines = mvarInternalType.FillJctTypePopUp(CInt(TypeFlag), Me)
+            For i = 1 To mvarInternalType.NumJctTypePopUpLines
+                If k < MaxLines Then
+                    k += 1
+                    PopUpText(k) = TypeLines(i)
+                End If
+            Next i
+        End If
+
+        If TypeFlag >= 1 Then
+            k += 1
+            If NumDesignAlerts = 0 Then
+                PopUpText(k) = "Design Alerts (none)"
+            Else
+                PopUpText(k) = "Design Alerts (" & ToSTR(NumDesignAlerts) & " defined)"
+            End If
+            If Not CommonStrings.EmptyString(Notes) Then
+                k += 1
+                PopUpText(k) = "Notes"
+            End If
+        End If
+
+        NumPopUpLines = k
+        FillPopUp = PopUpText
     End Function
 
 End Class

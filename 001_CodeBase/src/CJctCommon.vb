@@ -884,14 +884,14 @@ Partial Friend Class CJctCommon
 			Dim HoldString1, HoldString2, HoldString3 As String
 			' The grid message is posted only for junctions that IsATransCalcWhatifJct accepts,
 			' and only when DoDataManipulationCaption is True.
-			If GlobalMod.IsATransCalcWhatifJct(Me.NextNumber) Then
+			If GlobalMod.IsATransCalcWhatifJct(Me.Number) Then
 				If CInt(Time) = Time Then 'must do this to avoid display of actual time when it should be "Last"
 					HoldString2 = "Last"
 				Else
 					HoldString2 = CStr(Time)
 				End If
 				HoldString1 = FullTransGridMessage(2566, str, HoldString2, Me.Name, True)
-				GlobalMod.AddNewGridMessageToMsgForms(2, HoldString1, Me.NextNumber, CStr((GlobalMod.JCTLABEL_INDEX)), HoldString3, True)
+				GlobalMod.AddNewGridMessageToMsgForms(2, HoldString1, Me.Number, CStr((GlobalMod.JCTLABEL_INDEX)), HoldString3, True)
 			End If
 		End If
 

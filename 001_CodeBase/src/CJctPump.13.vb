@@ -89,6 +89,26 @@ Partial Friend Class CJctPump
 		jctpumplistPipeGroup
 	End Enum
 	
+	''' <summary>
+	''' Density (lbm/ft3) at which the pump curve was taken, from RefDensityType: water at STP, the
+	''' user's value, or, with no correction (or no user units), the fluid's own density so that
+	''' the curve is used as given.
+	''' </summary>
+	Private Function GetCurveRefDensity() As Single
+		Select Case RefDensityType
+			Case refdensityEnum.WaterAtSTP
+				GetCurveRefDensity = 62.375F
+			Case refdensityEnum.UserSpecified
+				If UnitsExist(RefDensityUserUnits) Then
+					GetCurveRefDensity = RefDensityUserValue * UNITS.Convert_To_lbm_ft3(RefDensityUserUnits)
+				Else
+					GetCurveRefDensity = Me.getDensity(0)
+				End If
+			Case Else
+				GetCurveRefDensity = Me.getDensity(0)
+		End Select
+	End Function
+
 	Private Function CalcVFDEfficiency(ByRef PowerBtuPerSec As Double) As Double
 		Dim dblVFDEff As Double
 		Dim snglPower As Single

@@ -111,7 +111,7 @@ Partial Friend Class CJctPump
                                 ' last index written, and the rest up to five cells are padded
                                 ' with 0.
                                 If j <= .NumNPSHCurveFitConsts Then
-                                    ClipString = ClipString & vbTab & ToSTR(.NPSHCurveFit(j))
+                                    ClipString = ClipString & vbTab & ToSTR(.NPSHCurveFitConstant(j))
                                 Else
                                     ClipString = ClipString & vbTab & ToSTR(0)
                                 End If

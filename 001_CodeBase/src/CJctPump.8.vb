@@ -69,6 +69,30 @@ Partial Friend Class CJctPump
             End With
         End If
 	End Sub
+
+	''' <summary>
+	''' Empties the motor and VFD efficiency data sets and resets their units to "None"; with
+	''' TerminateObject both sets are released instead.
+	''' </summary>
+	Public Sub ClearAllMotorAndVFDEffData(Optional ByRef TerminateObject As Boolean = False)
+		If TerminateObject = True Then
+			mvarMotorEfficiency = Nothing
+			mvarVFDEfficiency = Nothing
+		Else
+			If mvarMotorEfficiency Is Nothing Then mvarMotorEfficiency = New CRawDataSet
+			With mvarMotorEfficiency
+				.ClearAllXYData()
+				.XUnits = "None"
+				.YUnits(1) = "None"
+			End With
+			If mvarVFDEfficiency Is Nothing Then mvarVFDEfficiency = New CRawDataSet
+			With mvarVFDEfficiency
+				.ClearAllXYData()
+				.XUnits = "None"
+				.YUnits(1) = "None"
+			End With
+		End If
+	End Sub
 	
 	''' <summary>
 	''' Resets the pump to defaults. JctName and MaxNumPipes are passed back from fields this method

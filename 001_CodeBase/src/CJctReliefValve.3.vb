@@ -5,6 +5,18 @@ Imports C1.Win.C1FlexGrid.Classic
 
 Partial Class CJctReliefValve
 
+    ' Loss types (LossType) as the copy code names them: 0 a Cv and 7 a Kv (closed at 0), 1 a K
+    ' factor (closed at -1), 3 a variable loss curve with its reference density, 5 and 8 the
+    ' variable Cv and Kv tables.
+    Private Enum lossTypeEnum
+        losstypeCv_Coeff = 0
+        losstypeKTable = 1
+        losstypeCoefficient = 3
+        losstypeCvTable = 5
+        losstypeKv_Coeff = 7
+        losstypeKvTable = 8
+    End Enum
+
     ' Opening type that follows variable data.
     Private Enum jctreliefvalveopeningEnum
         jctreliefvalveopeningvariable = 2
@@ -531,6 +543,15 @@ SkipCloseTransientDataCopy:
 				ConstraintName = mvarConstraintName(Index)
 			End If
 			
+		End Get
+	End Property
+
+	''' <summary>
+	''' The name the relief valve window uses for ConstraintName.
+	''' </summary>
+	Public ReadOnly Property ConstraintArray(ByVal Index As Integer) As String
+		Get
+			ConstraintArray = ConstraintName(Index)
 		End Get
 	End Property
 	

@@ -2,14 +2,15 @@ Option Strict Off
 Option Explicit On
 Partial Friend Class CJctReliefValve
 
-    ' Loss models of the relief valve (LossType).
+    ' Loss models of the relief valve (LossType). The variable Cv and Kv tables are 5 and 8, as
+    ' VariableCvKvOK and the rate tables read them.
     Private Enum ReliefValveLossType
         lossTypeCustom = 0
         lossTypeCriticalFlow = 1
         lossTypeBallVlv1000 = 2
         lossTypeFixed = 3
-        lossTypeVariableCv = 4
-        lossTypeVariableKv = 5
+        lossTypeVariableCv = 5
+        lossTypeVariableKv = 8
     End Enum
 
     Public Function VariableCvKvOK(ByRef Parent As CJctCommon, ByRef msg As String) As Boolean

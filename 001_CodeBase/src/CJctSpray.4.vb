@@ -4,19 +4,28 @@ Option Explicit On
 Imports VB = Microsoft.VisualBasic
 Partial Friend Class CJctSpray
 
-    ' Loss kinds.
+    ' Loss kinds as the shared text helpers number them (3 = variable loss curve).
     Private Enum JunctionLossTypes
-        JunctionLossTypeExternal = 0
+        JunctionLossTypeExternal = 3
     End Enum
 
-    ' Loss kinds.
-    Private Enum JctLossTypeEnum
-        External = 0
+    ' Loss kinds (LossType): 0 the Cd with an exit flow area, 1 a K factor, 3 an external
+    ' (variable) loss curve.
+    Private Enum LossTypeEnum
+        ImpedancePlateCalculated = 0
+        KFactor = 1
+        External = 3
     End Enum
 
-    ' Curve fit kinds.
+    ' Slots of the two transient data sets (RepeatTransient and the transient data).
+    Private Enum HalfSteps
+        oldStep = 0
+        newStep = 1
+    End Enum
+
+    ' Curve fit kinds (CurveFitType): 2 is the X-Y interpolated curve of a raw data set.
     Private Enum CurveFitEnum
-        UseKCurve = 0
+        UseKCurve = 2
     End Enum
 
     ' How much CopyJctTypeFrom copies.
@@ -648,7 +657,7 @@ Partial Friend Class CJctSpray
 
         Select Case LossType
             ' The reference density is checked only for the external loss type.
-            Case JctLossTypeEnum.External
+            Case LossTypeEnum.External
                 ' Reference Density
                 mvarNumPropDefs = mvarNumPropDefs + 1
                 mvarPropDefString(mvarNumPropDefs) = "Reference Density"

@@ -2,6 +2,9 @@ Option Strict Off
 Option Explicit On
 Partial Friend Class CJctValve
 
+    ' Count of one field (or one counter) passed to the scenario comparison helpers.
+    Private Const iONE As Integer = 1
+
     '
     '
 
@@ -62,7 +65,7 @@ Partial Friend Class CJctValve
                 ' empty, the parent's value decides.
                 If Len(ValueAsStringScenario) > 0 Then
                     If CInteger(ValueAsStringScenario, False) = 0 Then
-                        If ScenarioAppNum = AppNumberEnum.appnumArrow And ScenarioDataVer = 0 Then
+                        If ScenarioAppNum = appNumbers.appNumberArrow And ScenarioDataVer = 0 Then
                             ValueAsStringScenario = ToSTR(1)
                         Else
                             NewJctIsAdded = True
@@ -105,7 +108,7 @@ Partial Friend Class CJctValve
             If DataFieldCtr = 11 Then
                 If Len(ValueAsStringScenario) > 0 Then
                     If CInteger(ValueAsStringScenario, False) = 0 Then
-                        If ScenarioAppNum = AppNumberEnum.appnumArrow And ScenarioDataVer = 0 Then
+                        If ScenarioAppNum = appNumbers.appNumberArrow And ScenarioDataVer = 0 Then
                             ValueAsStringScenario = ToSTR(1)
                         Else
                             NewJctIsAdded = True

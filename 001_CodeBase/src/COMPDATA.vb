@@ -835,4 +835,144 @@ Partial Module COMPDATA
 
 #End Region
 
+    ' Enums the program's output, design alert and data code names through COMPDATA. The output
+    ' parameter indexes count from 1, in the order the design alert code lists them.
+    Public Enum CalcLocEnum
+        InPipe = 1
+        OutPipe = 2
+        TransInPipe = 3
+    End Enum
+
+    Public Enum ItemType
+        All = 0
+        Compressor = 1
+        Valve = 2
+        Orifice = 3
+        PressureRegulator = 4
+        GravityValve = 5
+        EmergencyShutoffValve = 6
+        Exchanger = 7
+        Tank = 8
+    End Enum
+
+    Public Enum PumpSumOutputParams_Enum
+        NPSHAMinIndex = 1
+        NPSHAMaxIndex = 2
+        DeltaPresMinindex = 3
+        DeltaPresMaxindex = 4
+        FlowRateMinindex = 5
+        FlowRateMaxindex = 6
+        MassFlowRateMinindex = 7
+        MassFlowRateMaxindex = 8
+        DynamicHeadAtDesignSpeedMinindex = 9
+        DynamicHeadAtDesignSpeedMaxindex = 10
+        AngularSpeedMinIndex = 11
+        AngularSpeedMaxIndex = 12
+        PowerConsumedMinIndex = 13
+        PowerConsumedMaxIndex = 14
+        RelativeEfficiencyMinIndex = 15
+        RelativeEfficiencyMaxIndex = 16
+        PresSuctionMinIndex = 17
+        PresSuctionMaxIndex = 18
+        PresDischargeMinIndex = 19
+        PresDischargeMaxIndex = 20
+    End Enum
+
+    Public Enum ValveSumOutputParams_Enum
+        DeltaPresMinindex = 1
+        DeltaPresMaxindex = 2
+        ZetaMinIndex = 3
+        ZetaMaxIndex = 4
+        PositionInstantMinIndex = 5
+        PositionInstantMaxindex = 6
+        SpeedMaxPosIndex = 7
+        RelativeOpeningMinIndex = 8
+        RelativeOpeningMaxindex = 9
+        AreaMinIndex = 10
+        Areamaxindex = 11
+        FlowRateMinindex = 12
+        FlowRateMaxindex = 13
+        MassFlowRateMinindex = 14
+        massflowratemaxindex = 15
+        presupstreamminindex = 16
+        PresUPStreamMaxIndex = 17
+        PresDNstreamMinIndex = 18
+        PresDNStreamMAxIndex = 19
+    End Enum
+
+    Public Enum OptimizeType
+        optimizeNone = 0
+        optimizeCostInReport = 1
+        optimizeCostInSize = 2
+        optimizeAdjustment = 3
+    End Enum
+
+    Public Enum JctOutputParamsEnum
+        Pres1MinIndex = 1
+        Pres1MaxIndex = 2
+        Pres2MaxIndex = 3
+        Pres2MinIndex = 4
+        DeltaPresMinIndex = 5
+        DeltaPresMaxIndex = 6
+        InflowHeightmindex = 7
+        OutflowHeightmindex = 8
+        NPSHMinIndex = 9
+        PresAirMinIndex = 10
+        PresAirMaxIndex = 11
+        JctControlValveEquivLength = 12
+        JctGasFraction = 13
+        JctVelocityHead = 14
+    End Enum
+
+    Public Enum PipeXOutputParamsEnum
+        FlowrateMinIndex = 1
+        MassFlowMinIndex = 2
+        VelocityMinIndex = 3
+        PresInMinIndex = 4
+        PresOutMinIndex = 5
+        VaporVolMaxIndex = 6
+    End Enum
+
+    Public Enum ForceSumOutputParamsEnum
+        FX_MinIndex = 1
+        FX_MaxIndex = 2
+        FY_MinIndex = 3
+        FY_MaxIndex = 4
+        FZ_MinIndex = 5
+        FZ_MaxIndex = 6
+    End Enum
+
+    Public Enum PipeOutputParamsEnum
+        NPSHAMinIndex = 1
+        NPSHRMinIndex = 2
+        PipeJunctionVelocityHead = 3
+        PipeJunctionVelocityHead2 = 4
+        PipeWallStressSTG1 = 5
+    End Enum
+
+    Public Enum SaveCopyingEnum
+        scOtherVariables = 0
+    End Enum
+
+    Public Enum PropertyDefinedEnum
+        pdeUndefined = 0
+        pdeDefined = 1
+    End Enum
+
+    Public Enum EquipType
+        etypeBooster = 0
+    End Enum
+
+    Public Enum SlurryOutputParamsEnum
+        SlurryPCTMinIndex = 1
+    End Enum
+
+    Public Enum DrainageObjectRuleTypeEnum
+        None = 0
+    End Enum
+
+    Public Enum PumpConfigurationTypeEnum
+        Off = 0
+    End Enum
+
 End Module

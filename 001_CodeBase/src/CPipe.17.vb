@@ -424,4 +424,103 @@ Partial Friend Class CPipe
 
     End Function
 
+    ''' <summary>
+    ''' Finds the junctions at the pipe's two ends: the one whose icon holds the pipe's end point is
+    ''' the downstream junction and the one holding its start point the upstream junction. With
+    ''' FastCheck a junction already recorded that still holds its end is kept without a search. An
+    ''' end at no junction is left unconnected. Returns the number of connected ends.
+    ''' </summary>
+    Public Function SetConnectedJcts(Optional ByRef FastCheck As Boolean = True) As Integer
+        Dim EndPoint As System.Drawing.PointF
+        Dim iEnd As Integer
+        Dim SgnPipeTag As Integer
+        Dim FoundIndex As Integer
+        Dim FoundTag As Integer
+        Dim CurIndex As Integer
+        Dim JctNum As Integer
+
+        If EXE_Mode Then On Error Resume Next
+
+        SetConnectedJcts = 0
+        For iEnd = 1 To 2
+            If iEnd = 1 Then
+                EndPoint = PointEnd
+                SgnPipeTag = 1
+                CurIndex = DownstreamJctIndex
+            Else
+                EndPoint = PointStart
+                SgnPipeTag = -1
+                CurIndex = UpstreamJctIndex
+            End If
+
+            FoundIndex = 0
+            If FastCheck And CurIndex > 0 And CurIndex <= MaxJctIndex Then
+                If CType(JctObj(CurIndex).GoJunction.Image, Northwoods.Go.GoObject).Bounds.Contains(EndPoint) Then FoundIndex = CurIndex
+            End If
+            If FoundIndex = 0 Then
+                For JctNum = 1 To MaxJctIndex
+                    If Not JctObj(JctNum) Is Nothing Then
+                        If CType(JctObj(JctNum).GoJunction.Image, Northwoods.Go.GoObject).Bounds.Contains(EndPoint) Then
+                            FoundIndex = JctNum
+                            Exit For
+                        End If
+                    End If
+                Next JctNum
+            End If
+
+            If FoundIndex > 0 Then
+                FoundTag = JctObj(FoundIndex).Number
+                SetConnectedJcts = SetConnectedJcts + 1
+            Else
+                FoundTag = 0
+            End If
+            ' The junctions' own pipe lists are set by their SetConnectedPipes pass, so only the
+            ' pipe's end tags and indices change here.
+            UpdateJctTag(SgnPipeTag, FoundTag, FoundIndex, True)
+        Next iEnd
+    End Function
+
+    ''' <summary>
+    ''' Checks that the pipe is connected at both ends (unless IgnoreConnections is set) and has a
+    ''' length and a flow area with units. The lines are kept for GetPropertyDefinedString-style
+    ''' listing and the answer is stored in Defined. With UpdateWorkspace the pipe's label is redrawn
+    ''' so the workspace shows the new status.
+    ''' </summary>
+    Public Function IsPipeDefined(ByVal UpdateWorkspace As Boolean, Optional ByVal IgnoreConnections As Boolean = False) As Boolean
+        Dim ReturnDefined As Boolean
+        Dim LineOK As Boolean
+
+        If EXE_Mode Then On Error Resume Next
+
+        mvarNumPropDefs = 0
+        ReDim mvarPropDefString(3)
+        ReDim mvarPropDefStatus(3)
+        ReturnDefined = True
+
+        If Not IgnoreConnections Then
+            LineOK = (UpstreamJctIndex > 0 And DownstreamJctIndex > 0)
+            mvarNumPropDefs = mvarNumPropDefs + 1
+            mvarPropDefString(mvarNumPropDefs) = "Pipe Connections"
+            mvarPropDefStatus(mvarNumPropDefs) = IIf(LineOK, 1, 0)
+            If Not LineOK Then ReturnDefined = False
+        End If
+
+        LineOK = (LengthTotal > 0 And UnitsExist(LengthUnits))
+        mvarNumPropDefs = mvarNumPropDefs + 1
+        mvarPropDefString(mvarNumPropDefs) = "Length"
+        mvarPropDefStatus(mvarNumPropDefs) = IIf(LineOK, 1, 0)
+        If Not LineOK Then ReturnDefined = False
+
+        LineOK = (Area(diaChangeEnum.diaInput) > 0)
+        mvarNumPropDefs = mvarNumPropDefs + 1
+        mvarPropDefString(mvarNumPropDefs) = "Pipe Size"
+        mvarPropDefStatus(mvarNumPropDefs) = IIf(LineOK, 1, 0)
+        If Not LineOK Then ReturnDefined = False
+
+        Defined = ReturnDefined
+        IsPipeDefined = ReturnDefined
+
+        If UpdateWorkspace Then UpdateLabel(False)
+    End Function
+
 End Class

@@ -91,7 +91,7 @@ Partial Friend Class CPipe
                 ' The index is looked up again for each loss ID rather than taken from the other
                 ' pipe.
                 AddLossIndex = AddLossMgr.GetAddLossIndex(.LossID(i))
-                mvarAddLossObj.AddNewLoss(.AddLoss(i), .LossID(i), .Quantity(i), .Angle(i), .AreaRatio(i), AddLossIndex)
+                mvarAddLossObj.AddNewLoss(.LossCategory(i), .LossID(i), .Quantity(i), .Angle(i), .AreaRatio(i), AddLossIndex)
             Next
         End With
         mvarPipeLossString = mvarAddLossObj.BuildLossString()

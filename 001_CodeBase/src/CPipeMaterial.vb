@@ -107,6 +107,30 @@ Friend Class CPipeMaterial
     End Property
 
     ''' <summary>
+    ''' The names the curve fit and material windows use for CurveFitConstant.
+    ''' </summary>
+    Public Property PropertyConstant(ByVal PropertyType As Integer, ByVal Index As Integer) As Single
+        Get
+            PropertyConstant = CurveFitConstant(PropertyType, Index)
+        End Get
+        Set(ByVal Value As Single)
+            CurveFitConstant(PropertyType, Index) = Value
+        End Set
+    End Property
+
+    Public ReadOnly Property CurveFitConstVal(ByVal PropertyType As Integer, ByVal Index As Integer) As Single
+        Get
+            CurveFitConstVal = CurveFitConstant(PropertyType, Index)
+        End Get
+    End Property
+
+    Public ReadOnly Property PhysicalPropertyValue(ByVal PropertyType As Integer, ByVal Index As Integer) As Single
+        Get
+            PhysicalPropertyValue = CurveFitConstant(PropertyType, Index)
+        End Get
+    End Property
+
+    ''' <summary>
     ''' Any index outside these five returns False.
     ''' </summary>
     Public ReadOnly Property PhysicalPropertyIsUsed(ByVal propertyIndex As Integer) As Boolean

@@ -261,6 +261,18 @@ Friend Class CPipeType
             InsulationDatabase = mvarInsulationDatabase(Index)
         End Get
     End Property
+
+    ''' <summary>
+    ''' Name of insulation set i, counted from 1; "" outside the sets.
+    ''' </summary>
+    Public ReadOnly Property InsulationName(ByVal Index As Integer) As String
+        Get
+            InsulationName = ""
+            If Not mvarInsulationDescription Is Nothing Then
+                If Index >= 0 And Index <= UBound(mvarInsulationDescription) Then InsulationName = mvarInsulationDescription(Index)
+            End If
+        End Get
+    End Property
     Public Property InsulationDataSetDefault() As String
         Get
             InsulationDataSetDefault = mvarInsulationDataSetDefault

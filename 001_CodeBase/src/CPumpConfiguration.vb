@@ -213,6 +213,15 @@ Friend Class CPumpConfiguration
             End If
         End Set
     End Property
+
+    ''' <summary>
+    ''' The name the pump window uses for NPSHCurveFitConstant.
+    ''' </summary>
+    Public ReadOnly Property NPSHCurveFitConst(ByVal Index As Integer) As Single
+        Get
+            NPSHCurveFitConst = NPSHCurveFitConstant(Index)
+        End Get
+    End Property
     ''' <summary>
     ''' The bounds check uses NumCurveFitConsts rather than the array length, so a count larger than
     ''' the array can still raise an error here.

@@ -11,68 +11,8 @@ Imports System.IO.Path
 
 Partial Class CScenario
 #Region "Fields"
-	Public Name As String
-	Public Parent As String
-	Public FullPath As String
-
-    Public NumScenarioJcts As Integer
-    Private mvarScenarioJctTags() As Integer
-    Private mvarScenarioJctData() As String
-    Private mvarScenarioJctDone() As Integer
-
-    Public NumScenarioPipes As Integer
-    Private mvarScenarioPipeTags() As Integer
-    Private mvarScenarioPipeData() As String
-    Private mvarScenarioPipeDone() As Integer
-
-    Public NumScenarioJctsTotal As Integer
     Private mvarScenarioJctDataTotal() As String
-    Public NumScenarioPipesTotal As Integer
     Private mvarScenarioPipeDataTotal() As String
-
-
-    Private mvarNumSysPropLines As Integer
-    Private mvarSysPropDataName() As String
-    Private mvarSysPropDataLine() As String
-
-    Private mvarNumSettingsLines As Integer
-    Private mvarSettingsDataName() As String
-    Private mvarSettingsDataLine() As String
-
-    Private mvarNumOutputLines As Integer
-    Private mvarOutputDataName() As String
-    Private mvarOutputDataLine() As String
-
-    Private mvarNumTransientControlLines As Integer
-    Private mvarTransientControlDataName() As String
-    Private mvarTransientControlDataLine() As String
-
-    Private ScenarioCostSettings As CostInfoType
-
-    Private mvarNumCostSettingsLines As Integer
-    Private mvarCostSettingsDataName() As String
-    Private mvarCostSettingsDataLine() As String
-
-    Private mvarNumOptCtrlLines As Integer
-    Private mvarOptCtrlDataName() As String
-    Private mvarOptCtrlDataLine() As String
-
-    Private mvarNumGSCCtrlLines As Integer
-    Private mvarGSCCtrlDataName() As String
-    Private mvarGSCCtrlDataLine() As String
-
-    Private NumScenarioJctDeltas As Integer
-    Private ScenarioJctDeltas() As JctDeltaType
-
-    Private mvarNumVRLines As Integer
-    Private mvarVRDataName() As String
-    Private mvarVRDataLine() As String
-
-    Private mvarNumDBConnectionLines As Integer
-    Private mvarDBConnectionName() As String
-    Private mvarDBConnectionLine() As String
-
-    Private ScenarioCostCalcMode As Integer
 
 #End Region
 #Region "Methods"

@@ -551,4 +551,487 @@ Partial Friend Class CScenarioManager
             End If
         Next i
     End Sub
+    Friend ProcessingUnarchive As Boolean
+
+    '---------------------------------------------------------------------------------------------------
+    Friend Function SetScenario(ByRef ScenarioPathName As String) As String
+        '---------------------------------------------------------------------------------------------------
+        'Sets the current scenario to the scenario specified by the path name.  Does this by finding the
+        'scenario number; calling getparentdata to read incoming/outgoing object information; temporarily
+        'setting the system data to the base case's data values; then reading any developed data according
+        'to the new scenario number; and updating global variables and the model according to parent data and
+        'any child data. The routine returns an error message if it encountered an error.
+        '---------------------------------------------------------------------------------------------------
+
+        Dim ErrorMessage As String
+        Dim ReturnValue As Boolean
+        Dim IsometricState As Boolean
+        Dim snaptogridsave As Integer
+        Dim ScenarioIndexNum As Integer 'scenario index in the array "myscenarios"
+        Dim ErrorLine As String
+        Dim KeepGoing As Boolean
+
+        'set flag if in Isometric state
+        IsometricState = False
+        If FORMWorkspace.DiagramWS.AFTPipeDrawStyle = AFTDiagram.AFTPipeDrawStyleEnum.Isometric Then
+            IsometricState = True 'so we can set it back
+            snaptogridsave = WorkspacePref.SnapToGrid
+            SetSnapToState(CInt(False))
+            ReturnValue = False
+            SetIsometricState(ReturnValue, True)
+            Application.DoEvents()
+            ' The saved value is written back so that the restore at the end uses the user's snap
+            ' setting rather than the value just forced off.
+            WorkspacePref.SnapToGrid = snaptogridsave
+        End If
+
+        ' Clear and disable the undo/redo actions
+        UndoRedoManager.ClearUndoList(UndoRedoMgr.actionListArchetypeEnum.listArchetypeWorkspace)
+        UndoRedoManager.ClearRedoList(UndoRedoMgr.actionListArchetypeEnum.listArchetypeWorkspace)
+        LoadUndoRedoMenus(FORMMenus.tb_Workspace_Undo, FORMMenus.ts_Undo, FORMMenus.tb_Workspace_Redo, FORMMenus.ts_Redo, UndoRedoMgr.actionListArchetypeEnum.listArchetypeWorkspace)
+
+        ProcessingUnarchive = False 'default setting
+        SolverError = SolverErrorEnum.NO_ERRORS
+
+        'get current scenario information and index
+        ScenarioIndexNum = GetScenarioIndex(ScenarioPathName)
+        ' Index 0 means the path was not found. Leaving here keeps the current path name
+        ' unchanged.
+        If ScenarioIndexNum = 0 Then
+            SetScenario = ToSTR(False)
+            Exit Function 'some problem
+        End If
+
+        ' Set before the parent data is built, so it already names the new scenario during the
+        ' load.
+        CurrentPathName = ScenarioPathName
+
+        FORMMDI.displayStatus("Loading Scenario -- Setting Up Parent Data")
+        Call BuildParentData(ScenarioIndexNum)
+
+        'get parent data and write it to the energy report messages
+        ErrorMessage = mvarScenario(ScenarioIndexNum).LoadScenario(True)
+        ' Applies to the base scenario at index 1, whichever scenario is being loaded, and resets
+        ' VariableProperties 2 or 3 to 0.
+        If GlobalDeclarations.ComplexityLevel >= 100 Then
+            mvarScenario(1).ChangeToStudentJunctionsTypes()
+            Select Case SystemData.VariableProperties
+                Case 2, 3
+                    SystemData.VariableProperties = 0
+            End Select
+        End If
+
+        ' Set before the error check, so it is on even when loading fails.
+        WorkspaceChangeFlag = True 'to enable saving of workspace (it resets variables and turns off the flag )
+
+        If Not ErrorMessage = vbNullString Then
+            SetScenario = ErrorMessage
+            Exit Function
+        End If
+
+        'get new parent data to AllJcts and AllPipes
+        FORMMDI.displayStatus("Loading Scenario -- Setting Up Object Connections")
+        AutoConnectAll(True)
+
+        SetSolverObjConnectionIndexes(objtypesEnum.objtypeBoth, 0)
+
+        DesignAlertMgr.ReMapAllObjectsAndSets()
+
+        FORMMDI.displayStatus("Loading Scenario -- Setting Up Final Information")
+
+        ErrorMessage = "Setting the maximum/minimum pipe diameters"
+        FindMaxMinDia() 'set maximum and minimum pipes diameters
+
+        'enable/disable cost report parameters
+        If IsAutomatedSizingUsedAny() Then
+            SetCostReportParamAvailibility(2, OptimizationData.ObjectiveCategory, OptimizationData.ObjectiveCostType(1))
+        Else
+            SetCostReportParamAvailibility(FORMMDI.costcalcMode, CostSettings.CostDataType, CostSettings.CostType(1))
+        End If
+        'set cost report units
+        SetUserCostReportUnits()
+
+        ' The generation is the separator count. With separator "|", the path "Base|A|B" gives 2.
+        mvarGeneration = CommonStrings.CountCharacterOccurence(mvarCurrentPathName, ScenarioPathSeparator) 'get generation of current scenario
+
+        ErrorMessage = "Setting raw data references"
+
+        Call SetRawDataReferences(0)
+
+        ' unarchive the output unless: 1. file missing (old output not available error),
+        ' 2. none possible due to missing fluid data (error message already gave that information)
+        KeepGoing = True
+        ' Output is not unarchived in batch mode, when fluid data is missing, or when only the
+        ' output file is used. The last case is handled in the block below.
+        If BatchMode Then
+            KeepGoing = False
+        ElseIf UseOutputFileOnly Then
+            KeepGoing = False
+        End If
+
+        If KeepGoing Then
+            ' While this is True, the handler below reports an unarchive failure as information,
+            ' clears the output windows and returns an empty message, so the scenario still loads
+            ' without results.
+            ProcessingUnarchive = True 'so if an error, it is fatal
+            FORMOutput.ClearFormOutputCtrls(CInt(False))
+            FORMMDI.displayStatus("Loading Scenario -- Unarchiving Output Data")
+            ' Without ErrorTrap, error handling is switched off, so runtime errors go to the
+            ' caller instead of the handler.
+            If Not ErrorTrap Then
+                On Error GoTo 0
+            End If
+
+            ' Steady runs always unarchive. Transient runs unarchive only if the transient output
+            ' file exists.
+            If FORMMDI.AnalysisType = analysisTypeEnum.analysisTypeSteady Then
+                If GeneralDebugFlag = gendebugEnum.gendebugStatup Then
+                    WriteDebugLineToFile("Calling UnarchiveOutput steady", 0, "", 1, 0, False)
+                End If
+
+                Call UnarchiveOutput(1, False)
+            ElseIf FileExists(mvarScenario(ScenarioIndexNum).TransientOutputFileNameFullPath) Then
+                If GeneralDebugFlag = gendebugEnum.gendebugStatup Then
+                    WriteDebugLineToFile("Calling UnarchiveOutput transient", 0, "", 1, 0, False)
+                End If
+
+                Call UnarchiveOutput(1, False)
+            End If
+
+            ProcessingUnarchive = False
+        End If 'KeepGoing
+
+        ' don't unarchive output if invoked from GoTo Output window and no output file
+        If UseOutputFileOnly Then
+            FORMOutput.ClearFormOutputCtrls(CInt(False))
+            FORMMDI.displayStatus("Loading Scenario -- Unarchiving Output Data")
+            ' if an output file was not created due to errors, then delete any pre-existing
+            ' ones so nothing is displayed in the Output Viewer for this scenario
+            If ScenarioMgr.DoesCurrentHaveDataAvailable() = False Then
+                DeleteFile((ScenarioMgr.ActiveScenario.TransientOutputFileNameFullPath))
+            End If
+            Call UnarchiveOutput(1, False)
+            ViewResults(True, False, True, -1)
+            ArrangeFormOutput()
+        End If
+
+        ' set the model status
+        If OutputData.IsThereOutput <> 0 Then
+            If GeneralDebugFlag = gendebugEnum.gendebugStatup Then
+                WriteDebugLineToFile("Calling SetModelStatus with output", 0, "", 1, 0, False)
+            End If
+
+            SetModelStatus(False, False, False)
+        Else
+            If GeneralDebugFlag = gendebugEnum.gendebugStatup Then
+                WriteDebugLineToFile("Calling SetModelStatus no output", 0, "", 1, 0, False)
+            End If
+
+            SetModelStatus(False, False, True)
+            If GeneralDebugFlag = gendebugEnum.gendebugStatup Then
+                WriteDebugLineToFile("Calling ShowLabelDirections no output", 0, "", 1, 0, False)
+            End If
+
+            FORMOutput.ShowLabelDirections(True) ' (don't use arrows)
+        End If
+
+        If GeneralDebugFlag = gendebugEnum.gendebugStatup Then
+            WriteDebugLineToFile("Done in SetScenario", 0, "", 1, 0, False)
+        End If
+
+        SetScenario = ""
+
+        ' Set only on the success path, so a failed load is never marked read-only here.
+        If DemoType = 4 Then 'open the scenario as a read only scenario if we're running the reader demo
+            ScenarioMgr.ActiveScenario.ReadOnlyScenarioFlag = 1
+        End If
+
+        FORMMDI.displayStatus(GetTrimmedScenarioName((ScenarioMgr.CurrentPathName), "Scenario: "))
+
+        If IsometricState Then 'set pipes back to isometric
+            My.Application.DoEvents()
+            SetSnapToState(WorkspacePref.SnapToGrid)
+            SetIsometricState(True, True)
+            SnapAllPipeAndJunctions(True, False)
+        End If
+
+        Exit Function
+
+ErrorHandler:
+
+        If ProcessingUnarchive Then
+            If GeneralDebugFlag = gendebugEnum.gendebugStatup Then
+                WriteDebugLineToFile("Unarchive error in SetScenario, err =" & Err.Number & ", " & Err.Description, 0, "", 1, 0, False)
+            End If
+            'It is not fatal to have problem unarchiving output, other than alerting the user
+            ErrorLine = "Error " & ToLowerAFT(ErrorMessage) & ". Please re-run the scenario to create output data."
+            ShowMessage(ErrorLine, MessageBoxButtons.OK, MessageBoxIcon.Information, Nothing, HelpSource.HelpEnum.CurrentHelpID, MessageBoxDefaultButton.Button1, Nothing)
+
+            ClearOutputWindows(False, True, False, False, False)
+
+            ' An empty return is the same value the success path returns, so an unarchive failure
+            ' does not reach the caller as an error.
+            ErrorMessage = ""
+        End If
+
+        If IsometricState Then 'set pipes back to isometric
+            My.Application.DoEvents()
+            ' Uses the snap value saved on entry.
+            SetSnapToState(snaptogridsave)
+            SetIsometricState(True, True)
+            SnapAllPipeAndJunctions(True, False)
+        End If
+        SetScenario = ErrorMessage
+    End Function
+    '---------------------------------------------------------------------------------------------------
+    Friend Sub ClearAllScenarios()
+        '---------------------------------------------------------------------------------------------------
+        'clears all unarchived scenarios from memory and resets count and current to zero.  This
+        'routine is normally encountered when switching to the complexity editor because it uses a temporary
+        'workspace setting.
+        '---------------------------------------------------------------------------------------------------
+        Dim ScenarioNum As Integer
+
+        If EXE_Mode Then
+            On Error Resume Next
+        End If
+
+        ' Releases entries from the count down to 1. The array keeps its size and entry 0 is not
+        ' touched.
+        For ScenarioNum = mvarNumScenarios To 1 Step -1
+            mvarScenario(ScenarioNum) = Nothing
+        Next ScenarioNum
+
+        ' Reset other properties
+        mvarNumScenarios = 0
+        ' "None" marks that no scenario is current.
+        mvarCurrentPathName = "None"
+        mvarCurrentNumber = 0
+        InitialScenarioNum = 0
+
+    End Sub
+    '---------------------------------------------------------------------------------------------------
+    Friend Sub BuildParentData(ByRef ScenarioIndex As Integer, Optional ByRef BuildDataForThisScenario As Boolean = False)
+        '---------------------------------------------------------------------------------------------------
+        'This routine finds the incoming and outgoing object data for the specified scenario.
+        'It starts by reading the incoming/outgoing data from the specified scenario's file.  It then
+        'reads the data for the next higher scenario, and so forth until it reaches the root.
+        '---------------------------------------------------------------------------------------------------
+        If EXE_Mode Then
+            On Error Resume Next
+        End If
+
+        Dim ParentPathName As String
+        Dim CurPathName As String
+        Dim TempStr As String
+        Dim LineNum As Integer
+        Dim DataPosition As Integer
+        Dim LineNumStart As Integer = 1 'starting line number (incoming/outgoing data are first lines)
+        Dim KeyWordEnd As Integer = 5 'line is name followed by ";"
+        Dim ParentScenarioIndex As Integer
+        Dim TempData As String
+
+        NumParentJcts = 0
+        ' Resetting the counts to 0 discards the previous scenario's parent data. The arrays are
+        ' resized to indices 0 and 1.
+        ReDim mvarParentJctTags(1)
+        ReDim mvarParentJctData(1)
+
+        NumParentPipes = 0
+        ReDim mvarParentPipeTags(1)
+        ReDim mvarParentPipeData(1)
+
+        ' With BuildDataForThisScenario set, the walk includes the scenario itself. Otherwise it
+        ' starts at its parent path.
+        If BuildDataForThisScenario Then
+            ParentPathName = Scenario(ScenarioIndex).FullPath
+        Else
+            ParentPathName = Scenario(ScenarioIndex).Parent
+        End If
+
+        'get name of the parent's parent
+        GetStringData(ParentPathName, LineNumStart, KeyWordEnd, TempStr, DataPosition, True)
+        CurPathName = TempStr
+
+        ' DataPosition is an Integer, so the loop runs while it is 0.
+        Do Until DataPosition
+            ParentScenarioIndex = GetScenarioIndex(CurPathName) 'get index for current scenario
+
+            ' An unknown path ends the walk, and data merged so far is kept.
+            If ParentScenarioIndex = 0 Then
+                Exit Sub
+            End If
+
+            With Scenario(ParentScenarioIndex)
+                'merge the parent's parents data with my data (parent's data takes precedence)
+
+                For LineNum = 0 To .NumScenarioJcts - 1
+                    TempData = .ScenarioJctListData(LineNum, False)
+                    ' 1 merges junction data and 2 merges pipe data. Both lists are read from
+                    ' index 0.
+                    Call MergeData(1, TempData)
+                Next LineNum
+
+                Dim LoopNum As Integer
+                For LoopNum = 0 To .NumScenarioPipes - 1
+                    TempData = .ScenarioPipeListData(LoopNum, False)
+                    Call MergeData(2, TempData)
+                Next LoopNum
+            End With
+
+            ' get name of the parent's parent
+            GetStringData(ParentPathName, LineNumStart, KeyWordEnd, TempStr, DataPosition, True)
+            ' Each pass appends the next TempStr after the separator, so lookups use an ever
+            ' longer path, e.g. "Base" and then "Base|A".
+            CurPathName = CurPathName & ScenarioPathSeparator & TempStr
+        Loop
+
+    End Sub
+
+    Private Sub MergeData(ByRef ObjType As Integer, ByRef DataString As String)
+
+        If GlobalDeclarations.EXE_Mode Then
+            ' Errors are skipped only in EXE mode; otherwise they reach the caller.
+            On Error Resume Next
+        End If
+
+        Dim ParentData As String
+        Dim iArrayIndex As Integer
+        Dim lObjectTag As Integer
+
+        If DataString.StartsWith("DELETED") Then
+            '   the parent object data has been deleted
+
+            '   get the object tag
+            lObjectTag = ComponentData.GetObjTag(ObjType, DataString)
+            iArrayIndex = Me.FindParentArrayIndex(ObjType, lObjectTag)
+            ' An index of zero means the tag is not cached, so there is nothing to remove.
+            If iArrayIndex > 0 Then
+                '   replace the current deleted cell with the last one
+                If ObjType = ComponentType.JCT Then
+                    ' The last entry is moved into the freed slot so the arrays stay packed
+                    ' without shifting, but order is not kept. With 5 junctions, deleting slot 2
+                    ' copies slot 5 into 2 and trims to 4.
+                    mvarParentJctTags(iArrayIndex) = mvarParentJctTags(NumParentJcts)
+                    mvarParentJctData(iArrayIndex) = mvarParentJctData(NumParentJcts)
+                    NumParentJcts = NumParentJcts - 1
+                    ReDim Preserve mvarParentJctTags(NumParentJcts)
+                    ReDim Preserve mvarParentJctData(NumParentJcts)
+                Else
+                    If ObjType = ComponentType.PIPE Then
+                        mvarParentPipeTags(iArrayIndex) = mvarParentPipeTags(NumParentPipes)
+                        mvarParentPipeData(iArrayIndex) = mvarParentPipeData(NumParentPipes)
+                        NumParentPipes = NumParentPipes - 1
+                        ReDim Preserve mvarParentPipeTags(NumParentPipes)
+                        ReDim Preserve mvarParentPipeData(NumParentPipes)
+                    End If
+                End If
+            End If
+
+        Else
+            lObjectTag = ComponentData.GetObjTag(ObjType, DataString)
+            iArrayIndex = Me.FindParentArrayIndex(ObjType, lObjectTag)
+            If iArrayIndex = 0 Then
+                '   this object does not exist in the parent project
+                If ObjType = ComponentType.JCT Then
+                    ' The count is raised before the ReDim so the new last slot exists when it is
+                    ' written.
+                    NumParentJcts = NumParentJcts + 1
+                    ReDim Preserve mvarParentJctTags(NumParentJcts)
+                    ReDim Preserve mvarParentJctData(NumParentJcts)
+                    mvarParentJctTags(NumParentJcts) = lObjectTag
+                    mvarParentJctData(NumParentJcts) = DataString
+                ElseIf ObjType = ComponentType.PIPE Then
+                    NumParentPipes = NumParentPipes + 1
+                    ReDim Preserve mvarParentPipeTags(NumParentPipes)
+                    ReDim Preserve mvarParentPipeData(NumParentPipes)
+                    mvarParentPipeTags(NumParentPipes) = lObjectTag
+                    mvarParentPipeData(NumParentPipes) = DataString
+                End If
+
+
+            Else
+                If ObjType = ComponentType.JCT Then
+                    ' The cached entry is overwritten with the merged result, so a later string
+                    ' for the same tag merges onto that result.
+                    ParentData = mvarParentJctData(iArrayIndex)
+                    mvarParentJctData(iArrayIndex) = BuildJctScenarioData(1, ParentData, DataString, "")
+
+                ElseIf ObjType = ComponentType.PIPE Then
+                    '   qualify this data value with the scenario name for every exception
+                    '   that it contains
+                    ParentData = mvarParentPipeData(iArrayIndex)
+                    mvarParentPipeData(iArrayIndex) = BuildPipeScenarioData(1, ParentData, DataString, "", False, GlobalDeclarations.appNumbers.appNumberCurrent, 0)
+
+                End If
+            End If
+        End If
+
+    End Sub
+
+    ''' <summary>
+    ''' Returns a dictionary containing the siblings to the active scenario as a key/value pair with 
+    ''' the key containing the numeric scenario index and the value containing the full path scenario name.
+    ''' </summary>
+    ''' <returns></returns>
+    ''' <remarks></remarks>
+    Friend Function GetScenarioSiblingsDictionary(ByVal ReturnFullPathNames As Boolean) As Dictionary(Of Integer, String)
+        GetScenarioSiblingsDictionary = New Dictionary(Of Integer, String)
+        ' Keys are array indexes, which shift after DeleteScenario, so the dictionary is valid
+        ' only until the next delete.
+        Dim iBasisScenario As Integer = ScenarioMgr.GetScenarioIndex(ScenarioMgr.CurrentPathName)
+        Dim iParent As Integer = ScenarioMgr.GetScenarioIndex(ScenarioMgr.Scenario(iBasisScenario).Parent)
+
+        ' A scenario with no resolvable parent, such as the base scenario, yields an empty
+        ' dictionary.
+        If iParent > 0 Then
+            'Gather siblings of basis scenario
+            Dim sParentScenarioFullPathName As String = ScenarioMgr.Scenario(iParent).FullPath
+            For iScen As Integer = 1 To ScenarioMgr.NumScenarios
+                If ScenarioMgr.Scenario(iScen).Parent = sParentScenarioFullPathName AndAlso
+                    iScen <> iBasisScenario Then
+                    GetScenarioSiblingsDictionary.Add(iScen, If(ReturnFullPathNames, ScenarioMgr.Scenario(iScen).FullPath, ScenarioMgr.Scenario(iScen).Name))
+                End If
+            Next iScen
+        End If
+    End Function
+
+
+    ''' <summary>
+    ''' Returns a dictionary of the siblings to the basis scenario.
+    ''' </summary>
+    ''' <param name="iBasisScenario">The index of the basis scenario for which to derive the "family"</param>
+    ''' <returns>A dictionary of the siblings to the basis scenario with keys FullPath, Name</returns>
+    ''' <remarks></remarks>
+    Friend Function GetScenarioSiblingsDictionary(ByVal iBasisScenario As String, ByVal ReturnFullPathNames As Boolean) As Dictionary(Of Integer, String)
+        GetScenarioSiblingsDictionary = New Dictionary(Of Integer, String)
+        ' iBasisScenario is declared as String and relies on the implicit conversions allowed by
+        ' Option Strict Off when it is used as an index.
+        Dim iParent As Integer = ScenarioMgr.GetScenarioIndex(ScenarioMgr.Scenario(iBasisScenario).Parent)
+        If iParent > 0 Then
+            'Gather siblings of basis scenario
+            Dim sParentScenarioFullPathName As String = ScenarioMgr.Scenario(iParent).FullPath
+            For iScen As Integer = 1 To ScenarioMgr.NumScenarios
+                If ScenarioMgr.Scenario(iScen).Parent = sParentScenarioFullPathName AndAlso
+                    iScen <> iBasisScenario Then
+                    GetScenarioSiblingsDictionary.Add(iScen, If(ReturnFullPathNames, ScenarioMgr.Scenario(iScen).FullPath, ScenarioMgr.Scenario(iScen).Name))
+                End If
+            Next iScen
+        End If
+
+    End Function
+
+    'Protect the common call to clear prior to Transient Results Solve. It is called by the Trans Solution Control form
+    ' and is being added to Optimization solve.
+    Friend Sub ClearScenarioPipeJctTotalDoneFlags()
+        For i As Integer = 1 To NumScenarios
+            mvarScenario(i).ScenarioPipeJctTotalDone = False
+        Next
+    End Sub
+
+    Friend Sub ClearScenarioUDTsDoneFlags()
+        For i As Integer = 1 To NumScenarios
+            mvarScenario(i).ScenarioUDTslDone = False
+        Next
+    End Sub
 End Class

@@ -159,6 +159,14 @@ Partial Friend Class CScenarioManager
     End Sub
 
     ''' <summary>
+    ''' FileName without folder and extension; an empty FileName gives the model file's name.
+    ''' </summary>
+    Private Function FileNameWithoutExtension(ByVal FileName As String) As String
+        If Len(FileName) = 0 Then FileName = Trim(ProjectName)
+        FileNameWithoutExtension = System.IO.Path.GetFileNameWithoutExtension(FileName)
+    End Function
+
+    ''' <summary>
     ''' Advances NextKBaseFileID until the name's full path does not exist yet. The returned ID is
     ''' consumed too. For example, with NextKBaseFileID = 5 and files _5 and _6 present, the result
     ''' is "_7.kbc" and NextKBaseFileID becomes 8.

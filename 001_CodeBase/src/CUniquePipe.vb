@@ -327,7 +327,7 @@ FinishUp:
             ' 0.
             If UnitsExist(WardDensityUnits) Then
                 'convert the ward density to lbm/ft3
-                ComputedWardDensity = (PipeMaterialList(MatNumber).PropertyValue(0, 0) * Convert_To_lbm_ft3(WardDensityUnits))
+                ComputedWardDensity = (PipeMaterialList(MatNumber).CurveFitConstant(0, 0) * Convert_To_lbm_ft3(WardDensityUnits))
             End If
 
         Else

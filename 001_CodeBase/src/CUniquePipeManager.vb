@@ -39,6 +39,21 @@ Friend Class CUniquePipeManager
         End Get
 
     End Property
+
+    ''' <summary>
+    ''' The unique pipe Index under the names the sizing code uses (Item, Unique); the same as UniquePipe.
+    ''' </summary>
+    Public ReadOnly Property Item(ByVal Index As Integer) As CUniquePipe
+        Get
+            Item = UniquePipe(Index)
+        End Get
+    End Property
+
+    Public ReadOnly Property Unique(ByVal Index As Integer) As CUniquePipe
+        Get
+            Unique = UniquePipe(Index)
+        End Get
+    End Property
     Private Sub Class_Initialize_Renamed()
         mvarNumUniquePipes = 0
     End Sub

@@ -63,6 +63,14 @@ Public Class CalcCvVsTime
         cvtimeOpening
     End Enum
 
+    ''' <summary>
+    ''' Loss coefficient the calculator works in (LocalCvOrKv): 0 Cv, 7 Kv.
+    ''' </summary>
+    Friend Enum cvtimeKvOrCvEnum
+        cvtimeCv = 0
+        cvtimeKv = 7
+    End Enum
+
     Friend Enum grideditEnum
         grideditCvVsOpenPct
         grideditCvVsTime

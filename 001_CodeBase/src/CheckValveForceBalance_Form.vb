@@ -70,6 +70,84 @@ Partial Public Class CheckValveForceBalance_Form
 
 #End Region 'Form Locals
 
+#Region "Diagram Layers"
+
+    ' A diagram layer is highlighted while the input it explains has the focus.
+    Private ReadOnly Property LengthActive() As Boolean
+        Get
+            Return TXT_LengthToCG.Focused
+        End Get
+    End Property
+    Private ReadOnly Property AreaActive() As Boolean
+        Get
+            Return TXT_DiskArea.Focused
+        End Get
+    End Property
+    Private ReadOnly Property WeightActive() As Boolean
+        Get
+            Return TXT_DiskWeight.Focused
+        End Get
+    End Property
+    Private ReadOnly Property InertiaActive() As Boolean
+        Get
+            Return TXT_DiskInertia.Focused
+        End Get
+    End Property
+    Private ReadOnly Property ThetaActive() As Boolean
+        Get
+            Return TXT_FullyOpenAngle.Focused Or TXT_FullyClosedAngle.Focused
+        End Get
+    End Property
+    Private ReadOnly Property SpringActive() As Boolean
+        Get
+            Return TXT_SpringConstant.Focused
+        End Get
+    End Property
+    Private ReadOnly Property TorqueForceActive() As Boolean
+        Get
+            Return TXT_ValveClosedTorque.Focused
+        End Get
+    End Property
+    Private ReadOnly Property AlphaActive() As Boolean
+        Get
+            Return OPT_ValveOrientation_SpecifyAngle.Focused
+        End Get
+    End Property
+    Private ReadOnly Property CWLengthActive() As Boolean
+        Get
+            Return TXT_Counterweight_CG.Focused
+        End Get
+    End Property
+    Private ReadOnly Property CWWeightActive() As Boolean
+        Get
+            Return TXT_Counterweight_LeverWeight.Focused
+        End Get
+    End Property
+    Private ReadOnly Property CWInertiaActive() As Boolean
+        Get
+            Return TXT_Counterweight_LeverInertia.Focused
+        End Get
+    End Property
+    Private ReadOnly Property CWBetaActive() As Boolean
+        Get
+            Return TXT_Counterweight_LeverAngle.Focused
+        End Get
+    End Property
+    ' The reference lines of the disk or of the counterweight lever are shown while one of
+    ' their inputs has the focus.
+    Private ReadOnly Property BaseRefActive() As Boolean
+        Get
+            Return LengthActive Or ThetaActive Or AlphaActive
+        End Get
+    End Property
+    Private ReadOnly Property CWRefActive() As Boolean
+        Get
+            Return CWLengthActive Or CWBetaActive
+        End Get
+    End Property
+
+#End Region 'Diagram Layers
+
 #Region "Form Code"
 
     Private Function DataOnCloseOK() As Boolean
@@ -408,7 +486,7 @@ Partial Public Class CheckValveForceBalance_Form
         Select Case e.ClickedItem.Name
 
             Case mPaste.Name
-                Call Junction_Mod.SpecWindowPasteMultipliers(Grid, False)
+                Call Junction_Mod.SpecWindowPasteMultipliers(Grid)
 
             Case mClear.Name
                 ' Only the text of scrollable cells is cleared. Fixed header cells keep their
@@ -416,7 +494,7 @@ Partial Public Class CheckValveForceBalance_Form
                 Grid.Clear(ClearWhereSettings.flexClearScrollable, ClearWhatSettings.flexClearText)
 
             Case mImport.Name
-                Call Junction_Mod.SpecWindowImportMultipliers(Grid, 0, False)
+                Call Junction_Mod.SpecWindowImportMultipliers(Grid, 0)
 
             Case mCopy.Name
                 Call Junction_Mod.SpecWindowCopyMultipliers(Grid, False, False)

@@ -71,4 +71,10 @@ Partial Module CommonNumbers
         Return Format(Number, GenerateNumberFormat(Low, High, Digits))
     End Function
 
+    Friend Sub SwapIntegers(ByRef Number1 As Integer, ByRef Number2 As Integer)
+        Dim Temp As Integer = Number1
+        Number1 = Number2
+        Number2 = Temp
+    End Sub
+
 End Module

@@ -57,4 +57,241 @@ Partial Module CommonStrings
         End Try
     End Function
 
+    ' Scenario data strings list an object's fields separated by commas; a field left empty in a
+    ' child scenario takes its parent's value. CompareDataString handles one field of such a
+    ' string and appends "," and the result to DataString:
+    '   ActionType 1 and 4 (merge): the scenario's field when it is given, else the parent's;
+    '   ActionType 2 and 3 (reduce): empty when the scenario's field equals the parent's, else the
+    '   scenario's field. KeepField (non-zero) writes the scenario's field even when equal, as
+    '   counters before entries that cannot be paired must be.
+    ' ScenarioFlag and ParentFlag are the error flags GetStringData returned for the two fields
+    ' (0 read, -1 empty, 1 past the end). FieldOrigin tells where the written value came from;
+    ' DataOrigin turns to datasourceScenario once any field came from the scenario.
+    Friend Sub CompareDataString(ByVal ActionType As Integer, ByRef DataString As String, ByVal ScenarioField As String, ByVal ParentField As String, ByRef FieldOrigin As datasourceEnum, ByRef DataOrigin As datasourceEnum, ByVal ScenarioFlag As Integer, ByVal ParentFlag As Integer, ByVal KeepField As Integer)
+        Dim Value As String
+        Dim ScenarioGiven As Boolean
+
+        If ScenarioField Is Nothing Then ScenarioField = ""
+        If ParentField Is Nothing Then ParentField = ""
+        If ScenarioFlag = 1 Then ScenarioField = ""
+        If ParentFlag = 1 Then ParentField = ""
+        ScenarioGiven = Len(ScenarioField) > 0
+
+        FieldOrigin = datasourceEnum.datasourceParent
+        Select Case ActionType
+            Case 2, 3
+                If KeepField = 0 And FieldsAreEqual(ScenarioField, ParentField) Then
+                    Value = ""
+                Else
+                    Value = ScenarioField
+                    If ScenarioGiven Then FieldOrigin = datasourceEnum.datasourceScenario
+                End If
+            Case Else
+                If ScenarioGiven Then
+                    Value = ScenarioField
+                    FieldOrigin = datasourceEnum.datasourceScenario
+                Else
+                    Value = ParentField
+                End If
+        End Select
+
+        If FieldOrigin = datasourceEnum.datasourceScenario Then DataOrigin = datasourceEnum.datasourceScenario
+        DataString = DataString & "," & Value
+    End Sub
+
+    ' Two fields hold the same value when their texts match or both are the same number.
+    Private Function FieldsAreEqual(ByVal Field1 As String, ByVal Field2 As String) As Boolean
+        If Field1 = Field2 Then Return True
+        If Len(Field1) = 0 Or Len(Field2) = 0 Then Return False
+        If IsNumeric(Field1) And IsNumeric(Field2) Then Return Val(Field1) = Val(Field2)
+        Return False
+    End Function
+
+    ' The variable part of a scenario data string: entries of FieldsPerEntry fields, numbered
+    ' FirstEntry to ScenarioLastEntry in the scenario string and ParentFirstEntry (-999: the same
+    ' as FirstEntry) to ParentLastEntry in the parent string. Both strings are read from ScenarioPos
+    ' and ParentPos on, and the pointers are left after the entries. Entries with the same number
+    ' are compared field by field with CompareDataString; a parent entry past the scenario's last
+    ' is read only to keep ParentPos in step. NoPairing (counts that differ) copies the scenario
+    ' entries as they are. EntryNumber counts the entries handled.
+    Friend Sub CompareVariableDataString(ByVal ActionType As Integer, ByVal FieldsPerEntry As Integer, ByRef EntryNumber As Integer, ByVal FirstEntry As Integer, ByRef DataString As String, ByVal ScenarioLastEntry As Integer, ByRef ScenarioPos As Integer, ByVal ScenarioString As String, ByVal ParentLastEntry As Integer, ByRef ParentPos As Integer, ByVal ParentString As String, ByVal SepType As Integer, ByRef DataOrigin As datasourceEnum, ByVal ScenarioName As String, ByVal KeepField As Integer, ByVal NoPairing As Boolean, ByVal ParentFirstEntry As Integer)
+        Dim ScenarioCount, ParentCount As Integer
+        Dim Entry, Field As Integer
+        Dim ScenarioField As String = ""
+        Dim ParentField As String = ""
+        Dim ScenarioFlag, ParentFlag As Integer
+        Dim FieldOrigin As datasourceEnum
+
+        If FieldsPerEntry < 1 Then FieldsPerEntry = 1
+        If ParentFirstEntry = -999 Then ParentFirstEntry = FirstEntry
+        ScenarioCount = System.Math.Max(ScenarioLastEntry - FirstEntry + 1, 0)
+        ParentCount = System.Math.Max(ParentLastEntry - ParentFirstEntry + 1, 0)
+
+        For Entry = 1 To System.Math.Max(ScenarioCount, ParentCount)
+            For Field = 1 To FieldsPerEntry
+                ScenarioField = ""
+                ParentField = ""
+                ScenarioFlag = 1
+                ParentFlag = 1
+                If Entry <= ScenarioCount Then READMOD.GetStringData(ScenarioString, ScenarioPos, SepType, ScenarioField, ScenarioFlag)
+                If Entry <= ParentCount Then READMOD.GetStringData(ParentString, ParentPos, SepType, ParentField, ParentFlag)
+                If Entry <= ScenarioCount Then
+                    If NoPairing Then
+                        CompareDataString(ActionType, DataString, ScenarioField, "", FieldOrigin, DataOrigin, ScenarioFlag, 1, 1)
+                    Else
+                        CompareDataString(ActionType, DataString, ScenarioField, ParentField, FieldOrigin, DataOrigin, ScenarioFlag, ParentFlag, KeepField)
+                    End If
+                End If
+            Next Field
+            EntryNumber = EntryNumber + 1
+        Next Entry
+    End Sub
+
+    ' Number in the program's standard form: Compact writes it plainly with up to six significant
+    ' digits (as a grid cell or a message needs it, read back the same), otherwise with digit
+    ' grouping and two decimals. Value may be a number or its text.
+    Friend Function FormatStandard(ByVal Value As Object, Optional ByVal Compact As Boolean = False) As String
+        Dim Number As Double
+        If Value Is Nothing Then Return ""
+        If TypeOf Value Is String Then
+            If Len(Trim(CStr(Value))) = 0 Then Return ""
+            Number = Val(CStr(Value))
+        Else
+            Number = CDbl(Value)
+        End If
+        If Compact Then
+            Return Number.ToString("G6", System.Globalization.CultureInfo.InvariantCulture)
+        Else
+            Return Format(Number, "Standard")
+        End If
+    End Function
+
+    ' The choices of the global edit grids' combo cells, by gePipeGridComboListEnum for pipes and
+    ' geJctGridComboListEnum for junctions; the divider separates replacing everything from the
+    ' changes made to part of the data.
+    Friend Function GetGEPipeGridComboListText(ByVal ComboItem As Integer) As String
+        Select Case ComboItem
+            Case gePipeGridComboListEnum.gePipeGridComboReplace : Return "Replace"
+            Case gePipeGridComboListEnum.gePipeGridComboReplaceAll : Return "Replace All"
+            Case gePipeGridComboListEnum.gePipeGridComboAdd : Return "Add"
+            Case gePipeGridComboListEnum.gePipeGridComboUpdate : Return "Modify"
+            Case gePipeGridComboListEnum.gePipeGridComboRemove : Return "Remove"
+            Case gePipeGridComboListEnum.gePipeGridComboApply : Return "Apply On"
+            Case gePipeGridComboListEnum.gePipeGridComboApplyAll : Return "Apply On All"
+            Case gePipeGridComboListEnum.gePipeGridComboUnapply : Return "Apply Off"
+            Case gePipeGridComboListEnum.gePipeGridComboUnapplyAll : Return "Apply Off All"
+            Case gePipeGridComboListEnum.gePipeGridComboHTConvection : Return "Convection"
+            Case gePipeGridComboListEnum.gePipeGridComboHTConductivity : Return "Conductivity"
+            Case gePipeGridComboListEnum.gePipeGridComboHTThickness : Return "Thickness"
+            Case gePipeGridComboListEnum.gePipeGridComboHTAreaRatio : Return "Area Ratio"
+            Case gePipeGridComboListEnum.gePipeGridComboDivider : Return "----------"
+            Case Else : Return ""
+        End Select
+    End Function
+
+    ' The list for a pipe combo cell of kind ComboKind (geEditGridComboBoxesEnum), items joined by
+    ' "|". NoTemplateData (1) leaves out adding and modifying, as the edit pipe has nothing of that
+    ' kind to add.
+    Friend Function FillGEPipeGridComboLists(ByVal ComboKind As Integer, Optional ByVal NoTemplateData As Integer = 0) As String
+        Dim Items As New List(Of Integer)
+        Select Case ComboKind
+            Case geEditGridComboBoxesEnum.gePipeInitialFlowCombo, geEditGridComboBoxesEnum.gePipeNotesCombo
+                Items.Add(gePipeGridComboListEnum.gePipeGridComboReplace)
+                If NoTemplateData = 0 Then Items.Add(gePipeGridComboListEnum.gePipeGridComboAdd)
+            Case geEditGridComboBoxesEnum.gePipeShowOnWorkspaceCombo, geEditGridComboBoxesEnum.gePipeLossesCombo,
+                 geEditGridComboBoxesEnum.gePipeConstraintsCombo, geEditGridComboBoxesEnum.gePipeCostDBCombo
+                Items.Add(gePipeGridComboListEnum.gePipeGridComboReplace)
+                If NoTemplateData = 0 Then Items.Add(gePipeGridComboListEnum.gePipeGridComboAdd)
+                Items.Add(gePipeGridComboListEnum.gePipeGridComboRemove)
+            Case geEditGridComboBoxesEnum.gePipeDesignLimitsCombo
+                Items.Add(gePipeGridComboListEnum.gePipeGridComboReplace)
+                If NoTemplateData = 0 Then
+                    Items.Add(gePipeGridComboListEnum.gePipeGridComboAdd)
+                    Items.Add(gePipeGridComboListEnum.gePipeGridComboUpdate)
+                End If
+                Items.Add(gePipeGridComboListEnum.gePipeGridComboRemove)
+            Case geEditGridComboBoxesEnum.gePipeHTFluidInternalCombo, geEditGridComboBoxesEnum.gePipeHTExternalCombo
+                Items.Add(gePipeGridComboListEnum.gePipeGridComboReplaceAll)
+                Items.Add(gePipeGridComboListEnum.gePipeGridComboDivider)
+                Items.Add(gePipeGridComboListEnum.gePipeGridComboHTConvection)
+                Items.Add(gePipeGridComboListEnum.gePipeGridComboApply)
+                Items.Add(gePipeGridComboListEnum.gePipeGridComboHTAreaRatio)
+            Case geEditGridComboBoxesEnum.gePipeHTPipeWallCombo
+                Items.Add(gePipeGridComboListEnum.gePipeGridComboReplaceAll)
+                Items.Add(gePipeGridComboListEnum.gePipeGridComboDivider)
+                Items.Add(gePipeGridComboListEnum.gePipeGridComboHTConductivity)
+                Items.Add(gePipeGridComboListEnum.gePipeGridComboHTThickness)
+                Items.Add(gePipeGridComboListEnum.gePipeGridComboApply)
+                Items.Add(gePipeGridComboListEnum.gePipeGridComboHTAreaRatio)
+            Case geEditGridComboBoxesEnum.gePipeHTInsulation1Combo, geEditGridComboBoxesEnum.gePipeHTInsulation2Combo, geEditGridComboBoxesEnum.gePipeHTInsulation3Combo
+                Items.Add(gePipeGridComboListEnum.gePipeGridComboReplaceAll)
+                Items.Add(gePipeGridComboListEnum.gePipeGridComboDivider)
+                Items.Add(gePipeGridComboListEnum.gePipeGridComboAdd)
+                Items.Add(gePipeGridComboListEnum.gePipeGridComboHTConductivity)
+                Items.Add(gePipeGridComboListEnum.gePipeGridComboHTThickness)
+                Items.Add(gePipeGridComboListEnum.gePipeGridComboApply)
+                Items.Add(gePipeGridComboListEnum.gePipeGridComboHTAreaRatio)
+        End Select
+        Return String.Join("|", Items.Select(Function(Item) GetGEPipeGridComboListText(Item)))
+    End Function
+
+    Friend Function GetGEJctGridComboListText(ByVal ComboItem As Integer) As String
+        Select Case ComboItem
+            Case geJctGridComboListEnum.geJctGridComboReplace : Return "Replace"
+            Case geJctGridComboListEnum.geJctGridComboReplaceAll : Return "Replace All"
+            Case geJctGridComboListEnum.geJctGridComboAdd : Return "Add"
+            Case geJctGridComboListEnum.geJctGridComboUpdate : Return "Update"
+            Case geJctGridComboListEnum.geJctGridComboRemove : Return "Remove"
+            Case geJctGridComboListEnum.geJctGridComboDivider : Return "----------"
+            Case Else : Return ""
+        End Select
+    End Function
+
+    ' The geJctGridComboListEnum entry whose text is ComboText, or -1.
+    Friend Function GetGEJctGridComboListEnum(ByVal ComboText As String) As Integer
+        Dim i As Integer
+        For i = 0 To geJctGridComboListEnum.geJctMax
+            If ComboText = GetGEJctGridComboListText(i) Then Return i
+        Next i
+        Return -1
+    End Function
+
+    ' The list for a junction combo cell of kind ComboKind (geEditJctGridComboBoxesEnum), items
+    ' joined by "|". NoTemplateData (1) leaves out adding and updating, as the edit junction has
+    ' nothing of that kind to add.
+    Friend Function FillGEJctGridComboLists(ByVal ComboKind As Integer, Optional ByVal NoTemplateData As Integer = 0) As String
+        Dim Items As New List(Of Integer)
+        Select Case ComboKind
+            Case geEditJctGridComboBoxesEnum.geJctInitialPressureCombo, geEditJctGridComboBoxesEnum.geJctInitialTemperatureCombo,
+                 geEditJctGridComboBoxesEnum.geJctShowOnWorkspaceCombo
+                Items.Add(geJctGridComboListEnum.geJctGridComboReplace)
+                Items.Add(geJctGridComboListEnum.geJctGridComboReplaceAll)
+            Case geEditJctGridComboBoxesEnum.geJctNotesCombo
+                Items.Add(geJctGridComboListEnum.geJctGridComboReplace)
+                If NoTemplateData = 0 Then Items.Add(geJctGridComboListEnum.geJctGridComboAdd)
+            Case geEditJctGridComboBoxesEnum.geJctDesignLimitsCombo
+                Items.Add(geJctGridComboListEnum.geJctGridComboReplace)
+                If NoTemplateData = 0 Then
+                    Items.Add(geJctGridComboListEnum.geJctGridComboAdd)
+                    Items.Add(geJctGridComboListEnum.geJctGridComboUpdate)
+                End If
+                Items.Add(geJctGridComboListEnum.geJctGridComboRemove)
+            Case geEditJctGridComboBoxesEnum.geJctConstraintsCombo, geEditJctGridComboBoxesEnum.geJctCostDBCombo, geEditJctGridComboBoxesEnum.geJctEnergyCostDBCombo
+                Items.Add(geJctGridComboListEnum.geJctGridComboReplace)
+                If NoTemplateData = 0 Then Items.Add(geJctGridComboListEnum.geJctGridComboAdd)
+                Items.Add(geJctGridComboListEnum.geJctGridComboRemove)
+        End Select
+        Return String.Join("|", Items.Select(Function(Item) GetGEJctGridComboListText(Item)))
+    End Function
+
+    ' Base area types of the valve junctions, numbered as GlobalMod.BaseAreaTypeEnum.
+    Public Enum BaseTypeEnum
+        BaseUpstreamPipe = BaseAreaTypeEnum.baseareaUpstream
+        BaseDownstreamPipe = BaseAreaTypeEnum.baseareaDownstream
+        baseManual = BaseAreaTypeEnum.baseareaUserArea
+        baseManualDiam = BaseAreaTypeEnum.baseareaUserDiameter
+        BaseUpstreamPipeReduced = BaseAreaTypeEnum.baseareaUpstreamReduced
+        BaseDownstreamPipeReduced = BaseAreaTypeEnum.baseareaDownstreamReduced
+    End Enum
+
 End Module

@@ -6,6 +6,93 @@ Partial Friend Class ControlValveForm
     Implements iCommonJunctionForm
     Implements iCommonJunctionTransientform
 
+    ' Valve types (JControlValve.ValveType), the Tag values of the OPT_ValveType buttons.
+    Private Const CV_TYPE_PRV As Integer = 0
+    Private Const CV_TYPE_PSV As Integer = 1
+    Private Const CV_TYPE_FCV As Integer = 2
+    Private Const CV_TYPE_PDCV As Integer = 3
+
+    ' Controlled pressure (Stagnation) and flow control kind (ControlType), the Tag values of the
+    ' OPT_Stagnation and OPT_ControlType buttons.
+    Private Const CV_STAGNATION As Integer = 0
+    Private Const CV_STATIC As Integer = 1
+    Private Const CV_CONTROL_HEAD As Integer = 0
+    Private Const CV_CONTROL_PRESSURE As Integer = 1
+
+    ' Loss coefficient kinds (LossType), the Tag values of the OPT_Loss buttons.
+    Private Const LOSSCOEFF_TYPE_MANUAL As Integer = -1
+    Private Const LOSSCOEFF_TYPE_CV As Integer = 0
+    Private Const LOSSCOEFF_TYPE_K As Integer = 1
+    Private Const LOSSCOEFF_TYPE_KVREF As Integer = 7
+
+    ' Columns of GRD_PctOpen, as LoadPctOpenGridHeaders labels them and TransferPctOpenData
+    ' reads them: open percent, Cv (or Kv), flow area and Xt.
+    Private Const COL_PCTOPEN_PCTOPEN As Integer = 1
+    Private Const COL_PCTOPEN_CV As Integer = 2
+    Private Const COL_PCTOPEN_AREA As Integer = 3
+    Private Const COL_PCTOPEN_K As Integer = 4
+
+    ' Columns of the transient grids: time, the controlled value (or percent open) and the
+    ' override value.
+    Private Const COL_INCIDENT_TIME As Integer = 1
+    Private Const COL_INCIDENT_PCTOPEN As Integer = 2
+    Private Const COL_INCIDENT_MASSFLOW As Integer = 3
+
+    ' Entries of JControlValve.TransientData: the two control variable transients, then the
+    ' failure closing and opening transients.
+    Private Const CV_CONTROLVARIABLE1TRANSIENT As Integer = 0
+    Private Const CV_CONTROLVARIABLE2TRANSIENT As Integer = 1
+    Private Const CV_FAILURECLOSINGTRANSIENT As Integer = 2
+    Private Const CV_FAILUREOPENINGTRANSIENT As Integer = 3
+
+    ' ParameterData.PreferredUnits entry of the time units (the transient grids' time heading).
+    Private Const CV_TIME_UNITS_SUBSCRIPT As Integer = TIME_UNITS
+
+    ' Transient values as absolute or relative to steady state (PctDependentValues), the Tag
+    ' values of the OPT_AbsoluteTransient buttons; normal special condition.
+    Private Const BOOL_ABSOLUTE As Integer = 0
+    Private Const BOOL_RELATIVE As Integer = 1
+    Private Const BOOL_NORMAL As Integer = 0
+
+    ' Transient start (AbsoluteTime), the Tag values of the OPT_StartTransient buttons.
+    Private Const UNSTEADY_MODE_TIME As Integer = 0
+    Private Const UNSTEADY_MODE_SINGLEEVENT As Integer = 1
+    Private Const UNSTEADY_MODE_DUALCYCLIC As Integer = 2
+    Private Const UNSTEADY_MODE_DUALSEQUENTIAL As Integer = 3
+
+    ' Event slots of EventParameter: the first (X) and second (Z) event.
+    Private Const EVENT_X As Integer = 0
+    Private Const EVENT_Z As Integer = 1
+
+    ' Cost levels of OptimizeFlag (GlobalMod.optlevelEnum) when the valve is not sized.
+    Private Const OPTIMIZE_OFF As Integer = optlevelEnum.optlevelNone
+    Private Const OPTIMIZE_COST_ONLY As Integer = optlevelEnum.optlevelCostReportOnly
+    Private Const OPTIMIZE_COST_INCLUDE As Integer = optlevelEnum.optlevelCostInObjective
+
+    ' LinkData: 0 for no link, -1 for the link basis, otherwise the tag of the linked valve.
+    Private Const AUTOSIZE_NO_LINK As Integer = 0
+    Private Const AUTOSIZE_LINK_BASIS As Integer = -1
+
+    ' Design alert sets offered: those of object type 23, as the valve forms list them.
+    Private Const CV_DESIGNALERT_FILTER As Integer = 23
+    ' Alerts saved before version 2 are not checked in the list.
+    Private Const ALERTVERSION2 As Integer = 2
+
+    ' No image on a tab, no item data in a list.
+    Private Const NO_ITEM As Integer = -1
+
+    ' Sizing choices of FRM_Sizing stored in OptimizeFlag by TransferOptimizationData.
+    Private Enum enumOptimizeFlag
+        None = 0
+        PctOpen = 1
+        TimeOpen = 2
+    End Enum
+
+    ' LinkData stored by TransferOptimizationData: no link to another valve.
+    Private Enum enumLinkDataFlag
+        LinkButDisplayColumns = 0
+    End Enum
+
     ''' <summary>
     ''' Fills every control on this form from FormJctObj.JControlValve and FormJctObj. Several
     ''' stored values are corrected on the object itself while loading: negative transient modes are
@@ -230,14 +317,14 @@ Partial Friend Class ControlValveForm
                     ' Any value not above the GetSpecialOutputFlags(0, True) threshold is shown as
                     ' an empty cell, not a number. The same test is used for every Y column below.
                     If .YValue(DataPt, 1) > GetSpecialOutputFlags(0, True) Then
-                        GRD_PctOpen.TextMatrix(DataPt, COL_PCTOPEN_AREA) = CommonStrings.ToSTR(.YValue(DataPt, 1))
-                    Else
-                        GRD_PctOpen.TextMatrix(DataPt, COL_PCTOPEN_AREA) = ""
-                    End If
-                    If .YValue(DataPt, 2) > GetSpecialOutputFlags(0, True) Then
-                        GRD_PctOpen.TextMatrix(DataPt, COL_PCTOPEN_CV) = CommonStrings.ToSTR(.YValue(DataPt, 2))
+                        GRD_PctOpen.TextMatrix(DataPt, COL_PCTOPEN_CV) = CommonStrings.ToSTR(.YValue(DataPt, 1))
                     Else
                         GRD_PctOpen.TextMatrix(DataPt, COL_PCTOPEN_CV) = ""
+                    End If
+                    If .YValue(DataPt, 2) > GetSpecialOutputFlags(0, True) Then
+                        GRD_PctOpen.TextMatrix(DataPt, COL_PCTOPEN_AREA) = CommonStrings.ToSTR(.YValue(DataPt, 2))
+                    Else
+                        GRD_PctOpen.TextMatrix(DataPt, COL_PCTOPEN_AREA) = ""
                     End If
                     If .YValue(DataPt, 3) > GetSpecialOutputFlags(0, True) Then
                         GRD_PctOpen.TextMatrix(DataPt, COL_PCTOPEN_K) = CommonStrings.ToSTR(.YValue(DataPt, 3))

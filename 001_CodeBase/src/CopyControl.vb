@@ -53,7 +53,7 @@ Friend Module CopyControl
                 ' A negative ProtectCheckTime skips the recheck, and LocalStatus stays False,
                 ' so the call returns False.
                 If SolveMod.ProtectCheckTime >= 0 Then
-                    TempTime = Timer - SolveMod.ProtectCheckTime
+                    TempTime = DateAndTime.Timer - SolveMod.ProtectCheckTime
                     ' Timer counts seconds since midnight, so a negative difference means
                     ' midnight has passed since the last check. For example, last check at
                     ' 86370 and now 20 gives -86350 + 86400 = 50 seconds.
@@ -74,7 +74,7 @@ Friend Module CopyControl
                         ' The time is reset before the checks, so the next interval starts
                         ' from this attempt even if it fails. On failure it is replaced again
                         ' below.
-                        SolveMod.ProtectCheckTime = Timer 'Reset time
+                        SolveMod.ProtectCheckTime = DateAndTime.Timer 'Reset time
                         LocalCheckType = 1
                         ' DebugTokens is saved and forced to follow DebugCheckTime, so the
                         ' check routines write to Token.dbg only when time checks are being
@@ -675,9 +675,9 @@ Friend Module CopyControl
                             ErrorOption = 0
                             LocalLastKeyType = Get_INI_LastKeyType()
                             Select Case LocalLastKeyType
-                                Case GlobalMod.aftHASPKeyType.aftHASPKeyTypeMax
+                                Case USBKeyMod.aftHASPKeyType.aftHASPKeyTypeMax
                                     ErrorMessage &= "A Stand-alone USB key was used the last time " & GlobalMod.AFTAppName & " was accessed"
-                                Case GlobalMod.aftHASPKeyType.aftHASPKeyTypeNone
+                                Case USBKeyMod.aftHASPKeyType.aftHASPKeyTypeNone
                                     ErrorMessage &= "A USB key was used the last time " & GlobalMod.AFTAppName & " was accessed"
                                 Case Else
                                     ErrorMessage &= "A Network USB key was used the last time " & GlobalMod.AFTAppName & " was accessed"
@@ -823,7 +823,7 @@ StartCodeLabel1:
         ' license code.
         AppProtectionID = CStr(AKSILvl)
         If ProtectionMode = GlobalMod.protectmodeEnum.protectmodeELicense Then
-            AppProtectionID = GlobalMod.elLicenseCode
+            AppProtectionID = elMod.elLicenseCode
         End If
         ' A user is logged only on a full check that ended with a license.
         If EXE_Mode And LogUsersToFile And CheckType = 0 And ProtectionMode <> GlobalMod.protectmodeEnum.protectmodeNoProtection Then 'This is an autoforte log file so adding a user
@@ -1337,7 +1337,7 @@ StartCodeLabel1:
         Dim LocalString As String
         ' Keeps the last two decimal digits. For example, 1234 gives 34, and a one-digit value
         ' is returned as it is.
-        LocalString = GlobalMod.ToSTR(Feature)
+        LocalString = ToSTR(Feature)
         If Len(LocalString) >= 2 Then
             LocalString = Right(LocalString, 2)
         End If
@@ -1382,4 +1382,11 @@ StartCodeLabel1:
         Return "Northfield Systems: (555) 555-0100 TEL / (555) 555-0101 FAX / support@northfield.example"
     End Function
 #End Region
+
+    ' The entries of PathObj (set up in IOFILES) that the protection checks read.
+    Friend Enum PathEnumN
+        ProgramDataFolder = 14 'the CrypKey folder
+        DebugTokenFile = 7 'temporary path of the protection checks
+        ChempakDataFolder = 9
+    End Enum
 End Module

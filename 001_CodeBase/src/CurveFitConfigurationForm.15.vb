@@ -463,7 +463,7 @@ Partial Friend Class CurveFitConfigurationForm
 
         LoadCurveFitComponents()
 
-        set_ItemSelectedToFitCurve(3, True)
+        ItemSelectedToFitCurve(3) = True
 
         ' LoadFlag stays True until the curve fit components and the fit selection are set;
         ' UpdateEqn and SetRefDensityFrame run only after it is cleared.

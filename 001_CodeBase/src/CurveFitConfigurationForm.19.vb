@@ -201,6 +201,38 @@ Partial Friend Class CurveFitConfigurationForm
         Return s
 
     End Function
+    '---member function to get the grid column holding a data type
+    Private Function GetGridColForDataType(ByVal CurveDataType As colDataTypeEnum) As Integer
+        'returns the first data column of the grid whose data type matches;
+        '  0 = no data column holds that type
+
+        Dim nColumn As Integer
+
+        For nColumn = 1 To NumDataCols
+            If ColDataType(nColumn) = CurveDataType Then
+                Return nColumn
+            End If
+        Next
+
+        Return 0
+
+    End Function
+    '---member function to get the grid column holding a property of the property object
+    Private Function GetGridColForPropertyIndex(ByVal PropertyIndex As Integer) As Integer
+        'returns the data column of the grid whose ColPropertyObjIndex matches;
+        '  0 = no data column holds that property
+
+        Dim nColumn As Integer
+
+        For nColumn = 1 To NumDataCols
+            If ColPropertyObjIndex(nColumn) = PropertyIndex Then
+                Return nColumn
+            End If
+        Next
+
+        Return 0
+
+    End Function
     '---member function to get a corresponding curve fit index for a data type
     Private Function GetCurveFitIndexForType(ByVal CurveDataType As colDataTypeEnum) As Integer
         'returns the index for the curve fit associated with a data type

@@ -385,6 +385,51 @@ Partial Friend Class CurveFitConfigurationForm
         colDataTypeKvVariable = 26
     End Enum
 
+    ''' <summary>
+    ''' Frozen rows of GRD_Data: row 1 names the quantity of each column (flow, pressure or
+    ''' temperature, power), row 2 holds its units. Data rows follow from FirstDataRowOffset + 1.
+    ''' </summary>
+    Private Const GRDRowFlowHead As Integer = 1
+    Private Const GRDRowPresTempHead As Integer = 1
+    Private Const GRDRowPowerHead As Integer = 1
+    Private Const GRDRowHead As Integer = 2
+
+    ''' <summary>
+    ''' Grid data types a component of the curve fit list stands for (ItemSelectedToFitCurve).
+    ''' </summary>
+    Private Enum eGrdDataCols As Integer
+        colRefPress = colDataTypeEnum.colDataTypeHeadPressure
+        colRefPressVar = colDataTypeEnum.colDataTypeKVariable
+    End Enum
+
+    ' Independent variable of a fluid's property tables (FluidIndVarText type 0).
+    Private Const FluidIndVarTemperature As Integer = 0
+
+    Private Enum independentTypeEnum As Integer
+        None = -1
+        Temperature = FluidIndVarTemperature
+    End Enum
+
+    ' ParameterData.PreferredUnits entries of pressure and temperature.
+    Private Enum ParameterUnitIndexEnum As Integer
+        PDPressure = PRESSURE_UNITS
+        PDTemperature = TEMPERATURE_UNITS
+    End Enum
+
+    ' Number of Y groups of a raw data set.
+    Private Enum NumYGroupsEnum As Integer
+        onegroup = 1
+        twogroups = 2
+    End Enum
+
+    ''' <summary>
+    ''' The curve fit type selected in LST_CurveFitType (curvefittypeEnums), the item value.
+    ''' </summary>
+    Private Function getCurveType() As curvefittypeEnums
+        If LST_CurveFitType.SelectedIndex < 0 Then Return curvefittypeEnums.curvefittypePolynomial
+        Return CType(LST_CurveFitType.AFTListSelectedValue, curvefittypeEnums)
+    End Function
+
     Public Enum colDependantTypeEnum As Integer
         colNotCurveFit = 0
         colIndependantX = 1

@@ -28,7 +28,7 @@ Partial Friend Class DBManage_Material_Form
 #Region "Private Methods"
 
     Private Sub BTN_Help_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
-        RENVEVIAHelp(HelpSource.HelpEnum.Adding_Custom_Pipe_Materials_to_the_Material_Database).OpenHelpFile()
+        AFTHelp(HelpSource.HelpEnum.Adding_Custom_Pipe_Materials_to_the_Material_Database).OpenHelpFile()
     End Sub
 
 

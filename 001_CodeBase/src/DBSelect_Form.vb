@@ -114,7 +114,7 @@ Friend Class DBSelect_Form
     End Sub
 
     Private Sub BTN_Help_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Help.Click
-        HelpSource.RENVEVIAHelp(HelpSource.HelpEnum.Database_Manager).OpenHelpFile()
+        HelpSource.AFTHelp(HelpSource.HelpEnum.Database_Manager).OpenHelpFile()
     End Sub
 
     Private Sub BTN_Select_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Select.Click

@@ -3,6 +3,18 @@ Option Explicit On
 
 Friend Class DiameterForm
 	Inherits System.Windows.Forms.Form
+	
+	' Pipe geometries of CMB_Geometry (LoadPipeGeometries, GlobalMod.PipeGeomEnum): the annulus
+	' is sized from the outer pipe ID and inner pipe OD, the noncylindrical pipe from its area.
+	Private Const GeomCylinder As Integer = PipeGeomEnum.pipeGeomCylindrical
+	Private Const GeomOpenChannel As Integer = PipeGeomEnum.pipeGeomAnnulus
+	Private Const GeomArea As Integer = PipeGeomEnum.pipeGeomNonCylinder
+	Private Const GeomCylindricalCoil As Integer = PipeGeomEnum.pipeGeomHelical
+	Private Const GeomRectangular As Integer = PipeGeomEnum.pipeGeomRectangular
+	
+	' Magnitude checks of CheckParameterMagnitude (GlobalMod.magnitudeValueTypeEnum).
+	Private Const validTypePositive As Integer = magnitudeValueTypeEnum.magnitudeGreaterThan
+	Private Const validTypeNone As Integer = magnitudeValueTypeEnum.magnitudeNoMaximum
 
 	Private Enum formusageEnum
 		formusageDiameter = 0

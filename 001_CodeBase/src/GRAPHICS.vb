@@ -74,6 +74,8 @@ Module GRAPHICS
         Public VRShowLinkedPipes As Integer
         Public Digits As Integer
         Public ShowBackgroundPicture As Integer
+        ''' <summary>The report's background colour; Empty for none, when titles keep their own colour.</summary>
+        Public VRBackColor As Color
         Public ShowGrid As Integer
         Public VRColorMapOptions As Integer
         Public VRColorMaps() As Integer
@@ -150,6 +152,7 @@ Module GRAPHICS
             VRShowLinkedPipes = OtherVisualOpt.VRShowLinkedPipes
             Digits = OtherVisualOpt.Digits
             ShowBackgroundPicture = OtherVisualOpt.ShowBackgroundPicture 'used
+            VRBackColor = OtherVisualOpt.VRBackColor
             ShowGrid = OtherVisualOpt.ShowGrid
             VRColorMapOptions = OtherVisualOpt.VRColorMapOptions
             ' Band arrays are sized to the largest band count among the three images, with a
@@ -201,6 +204,23 @@ Module GRAPHICS
     ''' allocates them.
     ''' </summary>
     Public VisualOutput As VisualPrefInfo
+
+    ' The input parameters of the pipe and junction output lists (their IDs in PipeOutputParams
+    ' and JctOutputParams, see OUTPUT) whose units the visual report looks up.
+    Friend Enum PipeInputID
+        Length = 102
+        IDdiameter = 103
+        RoughnessHeight = 105
+        AmbientTemperature = 107
+    End Enum
+
+    Friend Enum JctInputID
+        Elevation = 36
+    End Enum
+
+    Friend Enum JctOutputID
+        Elevation = 36
+    End Enum
 
     Public Enum VRModeEnum
         ModeInput
@@ -1281,7 +1301,7 @@ Module GRAPHICS
                 Case PipeInputID.IDdiameter
                     TempStr = PipeObj(PipeIndex).IDUnits
                 Case PipeInputID.RoughnessHeight
-                    If PipeObj(PipeIndex).Geometry = PipeGeometryEnum.pipegeometryNONCYLINDER Then
+                    If PipeObj(PipeIndex).Geometry = PipeGeomEnum.pipeGeomNonCylinder Then
                         TempStr = PipeObj(PipeIndex).NonCylinderDimension1Units
                     Else
                         TempStr = ParameterData.PreferredUnits(1)
@@ -1487,7 +1507,7 @@ Module GRAPHICS
                     Case PipeInputID.IDdiameter 'ID (diameter)
                         RetStr = PipeObj(PipeIndex).IDUnits
                     Case PipeInputID.RoughnessHeight 'roughness height
-                        If PipeObj(PipeIndex).Geometry = PipeGeometryEnum.pipegeometryNONCYLINDER Then
+                        If PipeObj(PipeIndex).Geometry = PipeGeomEnum.pipeGeomNonCylinder Then
                             RetStr = PipeObj(PipeIndex).NonCylinderDimension1Units
                         Else
                             RetStr = ParameterData.PreferredUnits(1)
@@ -2938,5 +2958,278 @@ Module GRAPHICS
     Public Function ConvertToPixelsUserHeight(ByVal Y As Double, ByVal ScaleHeight As Double, ByVal OriginalHeightInPixels As Integer) As Double
         ConvertToPixelsUserHeight = Y / (ScaleHeight / OriginalHeightInPixels)
     End Function
+
+    ''' <summary>
+    ''' A colour map of a workspace layer: the pipe output parameter it maps (Group, ParamID, Units)
+    ''' and its bands, each a colour with an operator and a value. The first band a pipe's value
+    ''' meets gives the pipe its colour, as in GetColorMapColor.
+    ''' </summary>
+    ''' <summary>
+    ''' The number of parameters of image VRImage whose units the legend lists: pipe parameters for
+    ''' ObjType 2, junction parameters for ObjType 1. A parameter without units ("" or "None") is
+    ''' not counted.
+    ''' </summary>
+    Public Function NumUnitsInVR(ByVal ObjType As Integer, ByVal VRImage As Integer) As Integer
+        Dim Count As Integer = 0
+        Dim i As Integer
+        If VRImage < 0 Or VisualOutput.NumPipeParams Is Nothing Then Return 0
+        If ObjType = 2 Then
+            For i = 1 To VisualOutput.NumPipeParams(VRImage)
+                If Trim(VisualOutput.PipeUnits(VRImage, i)) <> "" And VisualOutput.PipeUnits(VRImage, i) <> "None" Then Count = Count + 1
+            Next i
+        ElseIf ObjType = 1 Then
+            For i = 1 To VisualOutput.NumJctParams(VRImage)
+                If Trim(VisualOutput.JctUnits(VRImage, i)) <> "" And VisualOutput.JctUnits(VRImage, i) <> "None" Then Count = Count + 1
+            Next i
+        End If
+        Return Count
+    End Function
+
+    Friend Class ColorMapInfo
+
+        Friend Enum Operators
+            LessThan = 0
+            LessThanEqual = 1
+            Equal = 2
+            GreaterThanEqual = 3
+            GreaterThan = 4
+        End Enum
+
+        Friend Enum ColorOptions
+            Pipes = 0
+            Labels = 1
+            Both = 2
+        End Enum
+
+        Friend Enum UserEditType
+            Color = 0
+            Operand = 1
+            Value = 2
+            RemoveRow = 3
+            AddRow = 4
+            ReverseColors = 5
+        End Enum
+
+        Friend ParamID As Integer
+        Friend Units As String = ""
+        Friend Group As OutputParamGroupEnum = OutputParamGroupEnum.paramGroupPipe
+        Friend NumberOfConditions As Integer
+        Friend DisplayAbsValue As Boolean
+        Friend ColorOption As ColorOptions = ColorOptions.Pipes
+        Friend AddValueToWorkspace As Boolean
+        Friend UserInputExists As Boolean
+        Friend AutoChooseParameter As Boolean
+        Friend IsAnimLayer As Boolean
+        Friend Max As Single
+        Friend Min As Single
+        Friend ColorMap As New Dictionary(Of AFTHSLColor, Tuple(Of Operators, Single))
+
+        Friend Sub New()
+            AutoChooseParameter = True
+        End Sub
+
+        ''' <summary>
+        ''' Reads the line WriteToFile wrote: the settings split on '|', then the bands, each
+        ''' "R G B:operator:value", split on ';'.
+        ''' </summary>
+        Friend Sub New(ByVal DataString As String)
+            Dim Fields() As String = DataString.Split("|"c)
+            If Fields.Length < 10 Then Return
+            ParamID = CInt(Fields(0))
+            Group = CType(CInt(Fields(1)), OutputParamGroupEnum)
+            Units = Fields(2)
+            NumberOfConditions = CInt(Fields(3))
+            DisplayAbsValue = CBool(Fields(4))
+            ColorOption = CType(CInt(Fields(5)), ColorOptions)
+            AddValueToWorkspace = CBool(Fields(6))
+            UserInputExists = CBool(Fields(7))
+            IsAnimLayer = CBool(Fields(8))
+            For Each Band As String In Fields(9).Split(";"c)
+                Dim Parts() As String = Band.Split(":"c)
+                If Parts.Length = 3 Then
+                    Dim rgb() As String = Parts(0).Split(" "c)
+                    Dim c As New AFTHSLColor(Color.FromArgb(CInt(rgb(0)), CInt(rgb(1)), CInt(rgb(2))))
+                    If Not ColorMap.ContainsKey(c) Then ColorMap.Add(c, New Tuple(Of Operators, Single)(CType(CInt(Parts(1)), Operators), CSng(Parts(2))))
+                End If
+            Next
+        End Sub
+
+        Friend Sub WriteToFile(ByRef sb As System.Text.StringBuilder)
+            Dim Bands As New List(Of String)
+            For Each c As AFTHSLColor In ColorMap.Keys
+                Dim rgb As Color = c
+                Bands.Add(CStr(rgb.R) & " " & CStr(rgb.G) & " " & CStr(rgb.B) & ":" & CStr(CInt(ColorMap(c).Item1)) & ":" & CStr(ColorMap(c).Item2))
+            Next
+            sb.AppendLine(CStr(ParamID) & "|" & CStr(CInt(Group)) & "|" & Units & "|" & CStr(NumberOfConditions) & "|" & CStr(DisplayAbsValue) & "|" & _
+                          CStr(CInt(ColorOption)) & "|" & CStr(AddValueToWorkspace) & "|" & CStr(UserInputExists) & "|" & CStr(IsAnimLayer) & "|" & _
+                          String.Join(";", Bands.ToArray()))
+        End Sub
+
+        Friend Shared Function OperatorText(ByVal Oper As Operators) As String
+            Select Case Oper
+                Case Operators.LessThan
+                    Return "<"
+                Case Operators.LessThanEqual
+                    Return "<="
+                Case Operators.Equal
+                    Return "="
+                Case Operators.GreaterThanEqual
+                    Return ">="
+                Case Else
+                    Return ">"
+            End Select
+        End Function
+
+        ''' <summary>
+        ''' The mapped value of each pipe (Values(PipeIndex)), absolute when DisplayAbsValue is set.
+        ''' Only steady pipe parameters have values here; other groups give none.
+        ''' </summary>
+        Private Function PipeValues() As Double()
+            Dim Values() As Double = Nothing
+            If Group <> OutputParamGroupEnum.paramGroupPipe Or MaxPipeIndex < 1 Then Return Nothing
+            If Not OutputData.IsThereOutput And Not PipeOutputParams(ParamID).InputType Then Return Nothing
+            ReDim Values(MaxPipeIndex)
+            GetPipeOutputVars(Values, ParamID, Units)
+            If DisplayAbsValue Then
+                For i As Integer = 1 To MaxPipeIndex
+                    Values(i) = Math.Abs(Values(i))
+                Next
+            End If
+            Return Values
+        End Function
+
+        Friend Sub RefreshMaxMinValues()
+            Dim Values() As Double = PipeValues()
+            Max = 0
+            Min = 0
+            If Values Is Nothing Then Return
+            Dim First As Boolean = True
+            For i As Integer = 1 To MaxPipeIndex
+                If Values(i) > GetSpecialOutputFlags(0, True) Then
+                    If First Or Values(i) > Max Then Max = CSng(Values(i))
+                    If First Or Values(i) < Min Then Min = CSng(Values(i))
+                    First = False
+                End If
+            Next
+        End Sub
+
+        ''' <summary>
+        ''' Spreads NumberOfConditions bands evenly from Min to Max, blue for the lowest to red for
+        ''' the highest, each "less than or equal" its upper value.
+        ''' </summary>
+        Friend Sub GenerateColorMap()
+            RefreshMaxMinValues()
+            ColorMap.Clear()
+            UserInputExists = False
+            If NumberOfConditions < 1 Then Return
+            For i As Integer = 1 To NumberOfConditions
+                Dim Hue As Double = 160.0
+                If NumberOfConditions > 1 Then Hue = 160.0 * (NumberOfConditions - i) / (NumberOfConditions - 1)
+                Dim c As New AFTHSLColor(Hue, 240.0, 120.0)
+                Dim BandValue As Single = Min + (Max - Min) * i / NumberOfConditions
+                If Not ColorMap.ContainsKey(c) Then ColorMap.Add(c, New Tuple(Of Operators, Single)(Operators.LessThanEqual, BandValue))
+            Next
+        End Sub
+
+        Friend Sub LoadColorMapIntoGrid(ByVal Grid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic)
+            Grid.Rows = ColorMap.Count + 1
+            Dim r As Integer = 1
+            For Each c As AFTHSLColor In ColorMap.Keys
+                Grid.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpBackColor, r, 0) = CType(c, Color)
+                Grid.TextMatrix(r, 1) = OperatorText(ColorMap(c).Item1)
+                Grid.TextMatrix(r, 2) = CStr(ColorMap(c).Item2)
+                r += 1
+            Next
+        End Sub
+
+        ''' <summary>
+        ''' Changes band Index (0-based, in band order): its colour, operator or value, or removes it.
+        ''' </summary>
+        Friend Sub UserEditColorMap(ByVal EditType As UserEditType, ByVal Index As Integer, ByVal NewValue As Object)
+            Dim Keys As New List(Of AFTHSLColor)(ColorMap.Keys)
+            If EditType = UserEditType.AddRow Then
+                ' A new last band, "> Max", in the first hue step not yet used.
+                Dim NewColor As New AFTHSLColor(0.0, 240.0, 120.0)
+                Dim Hue As Double = 0.0
+                Do While ColorMap.ContainsKey(NewColor) And Hue < 240.0
+                    Hue = Hue + 10.0
+                    NewColor = New AFTHSLColor(Hue, 240.0, 120.0)
+                Loop
+                If Not ColorMap.ContainsKey(NewColor) Then ColorMap.Add(NewColor, New Tuple(Of Operators, Single)(Operators.GreaterThan, Max))
+                NumberOfConditions = ColorMap.Count
+                UserInputExists = True
+                Return
+            ElseIf EditType = UserEditType.ReverseColors Then
+                ' The colours run the other way; each band keeps its operator and value.
+                Dim Bands As New List(Of Tuple(Of Operators, Single))(ColorMap.Values)
+                Dim NewMap As New Dictionary(Of AFTHSLColor, Tuple(Of Operators, Single))
+                For i As Integer = 0 To Keys.Count - 1
+                    NewMap.Add(Keys(Keys.Count - 1 - i), Bands(i))
+                Next
+                ColorMap = NewMap
+                UserInputExists = True
+                Return
+            End If
+            If Index < 0 Or Index >= Keys.Count Then Return
+            Dim NewMap As New Dictionary(Of AFTHSLColor, Tuple(Of Operators, Single))
+            For i As Integer = 0 To Keys.Count - 1
+                Dim Key As AFTHSLColor = Keys(i)
+                Dim Band As Tuple(Of Operators, Single) = ColorMap(Key)
+                If i = Index Then
+                    Select Case EditType
+                        Case UserEditType.RemoveRow
+                            Continue For
+                        Case UserEditType.Color
+                            Key = CType(NewValue, AFTHSLColor)
+                        Case UserEditType.Operand
+                            Band = New Tuple(Of Operators, Single)(CType(NewValue, Operators), Band.Item2)
+                        Case UserEditType.Value
+                            Band = New Tuple(Of Operators, Single)(Band.Item1, CSng(NewValue))
+                    End Select
+                End If
+                If Not NewMap.ContainsKey(Key) Then NewMap.Add(Key, Band)
+            Next
+            ColorMap = NewMap
+            NumberOfConditions = ColorMap.Count
+            If EditType <> UserEditType.RemoveRow Then UserInputExists = True
+        End Sub
+
+        ''' <summary>
+        ''' Colours the workspace pipes (LayerColor) by their band; a pipe that meets no band keeps
+        ''' its layer colour. Refresh redraws the workspace afterwards.
+        ''' </summary>
+        Friend Sub ApplyMapOrAnimationToWorkspace(ByVal Refresh As Boolean)
+            If PipeObj Is Nothing Then Return
+            Dim Values() As Double = PipeValues()
+            If Values Is Nothing Or ColorMap.Count = 0 Then Return
+            For i As Integer = 1 To MaxPipeIndex
+                If PipeObj(i) Is Nothing OrElse PipeObj(i).GoPipe Is Nothing Then Continue For
+                Dim v As Double = Values(i)
+                If v <= GetSpecialOutputFlags(0, True) Then Continue For
+                For Each c As AFTHSLColor In ColorMap.Keys
+                    Dim Hit As Boolean
+                    Dim BandValue As Single = ColorMap(c).Item2
+                    Select Case ColorMap(c).Item1
+                        Case Operators.LessThan
+                            Hit = v < BandValue
+                        Case Operators.LessThanEqual
+                            Hit = v <= BandValue
+                        Case Operators.Equal
+                            Hit = v = BandValue
+                        Case Operators.GreaterThanEqual
+                            Hit = v >= BandValue
+                        Case Else
+                            Hit = v > BandValue
+                    End Select
+                    If Hit Then
+                        If ColorOption <> ColorOptions.Labels Then PipeObj(i).GoPipe.LayerColor = CType(c, Color)
+                        Exit For
+                    End If
+                Next
+            Next
+            If Refresh And Not FORMWorkspace Is Nothing Then FORMWorkspace.DiagramWS.Refresh()
+        End Sub
+
+    End Class
 
 End Module

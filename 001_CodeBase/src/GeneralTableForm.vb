@@ -85,7 +85,7 @@ Friend Class GeneralTableForm
 			.Col = 1
 			.TopRow = .FrozenRows + 1
 		End With
-        Call SizeGrid(GRD_Data)
+        Call SizeGridGeneric(GRD_Data, 0)
         GRD_Data.AutoSizeCol(2, 40)
 		
 	End Sub
@@ -178,7 +178,7 @@ Friend Class GeneralTableForm
             .Col = 1
             .TopRow = .FrozenRows + 1
 		End With
-        Call SizeGrid(GRD_Data)
+        Call SizeGridGeneric(GRD_Data, 0)
         GRD_Data.AutoSizeCol(1, 40)
         GRD_Data.AutoSizeCol(2, 40)
 	End Sub
@@ -309,4 +309,13 @@ Goodbye:
         End Select
     End Sub
 
+
+	' The unit families of the table's columns: lengths, and the time column of the grid.
+	Private Const eLength As Integer = LENGTH_UNITS
+	Private Const eGrid As Integer = TIME_UNITS
+
+	' The unit family number (ParameterData.PreferredUnits index) of a column kind.
+	Private Function MakeUnitFamily(ByVal ColumnUnits As Integer) As Integer
+		Return ColumnUnits
+	End Function
 End Class

@@ -12,6 +12,14 @@ Imports C1.Win.C1FlexGrid.Classic
 ''' </summary>
 Friend Class GlobalJctForm
 	Inherits System.Windows.Forms.Form
+	
+	' Settings of ListSelect and GridSelect for the select buttons.
+	Private Enum IndexListOptionEnum
+		indexSelectAll = -1
+		indexUnselectAll = 0
+		indexInvert = 1
+		indexSelectWorkspace = 2
+	End Enum
 
 	'DATA STRUCTURES --------------------------------------------------------------------
 	

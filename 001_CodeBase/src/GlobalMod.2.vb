@@ -148,6 +148,19 @@ Module GlobalMod
         ''' not one past the end.
         ''' </summary>
         baseareaMax = 5
+        ''' <summary>
+        ''' The names the junction forms use: the user's area or diameter as above, the smaller or
+        ''' larger of the two connected pipes' areas, and the reduced areas (the smaller pipe's, or
+        ''' half way between the two).
+        ''' </summary>
+        BaseAreaTypeUser = 2
+        BaseAreaTypeDiameter = 3
+        BaseAreaTypeMin = 6
+        BaseAreaTypeMax = 7
+        BaseAreaTypeSmaller = 6
+        BaseAreaTypeLarger = 7
+        baseAreaTypeReducedMinArea = 8
+        baseAreaTypeReducedAreaHalfWay = 9
     End Enum
     
     Public Enum BatchRunTypeEnum
@@ -760,6 +773,61 @@ Module GlobalMod
         WEIR = 28
         TURBINE = 29
         MaxJctType = 29
+        ''' <summary>
+        ''' Other names the code gives the junction types: "no type" (0), the types of this program
+        ''' under the names of the file formats it reads (the codes the window sizing lists), and
+        ''' the types of other programs' models, numbered from 101 so that no junction of this
+        ''' program takes them.
+        ''' </summary>
+        Undefined = 0
+        NONE = 0
+        NO_TYPE = 0
+        TypeNONE = 0
+        jtUndefined = 0
+        Pipe = 0
+        Object_To_Hide = -1
+        JunctionTypeMax = MaxJctType
+        jePump = PUMP
+        ReliefValveJct = RELIEF_VALVE
+        jtypeTEE = TEE_AND_WYE
+        jtypeDEADLEG = DEAD_END
+        jtypeHEATEX = HEAT_EXCH
+        STANDARD_JCT_CODE = 1
+        BLEED_OFF_CODE = 2
+        FLOWCHANGE_CODE = 3
+        HEAT_INPUT_COOLED_CODE = 4
+        DOUBLE_EXPANSION_CODE = 5
+        DEADEND_CODE = 6
+        CONTROL_VALVE_CODE = 9
+        CHECK_VALVE_CODE = 10
+        ABANDONED_PIPE_CODE = 11
+        FIRE_CODE = 12
+        HCLD_CODE = 13
+        CONNECTOR_CODE = 14
+        FIXED_HEAD_CODE = 15
+        HEAT_EXCHANGER_CODE = HEAT_EXCH
+        VESSEL_CODE = 16
+        LIFT_STATION_CODE = 17
+        DRAFT_VAPOR_CODE = 18
+        DRAFT_VAPOR_BOILER_CODE = 19
+        VAPOR_PRODUCTION_CODE = 20
+        RELIEF_VALVE_CODE = 21
+        FIXED_PRESSURE_CODE = PRESSURE_KNOWN
+        REDUCER_CODE = AREA_CHANGE
+        Inlet = 101
+        Outlet = 102
+        Control = 103
+        FanSimple = 104
+        HIDesuper = 105
+        BackFlowPreventer = 106
+        Damper = 107
+        Sprinkler = 108
+        FlowSplit = 109
+        HandValve = 110
+        PRoot = 111
+        jtypeBoundary_Condition = 112
+        jtypeCROSS = 113
+        jtypeAIRCOOLER = 114
     End Enum
     
     Public Enum LangGroupEnum
@@ -906,6 +974,7 @@ Module GlobalMod
         pipeGeomHelical
         pipeGeomRectangular
         pipeGeomLast = 4
+        PipeGeomPipeRect = pipeGeomRectangular
     End Enum
     
     Public Enum PipeHTOutputEnum
@@ -1177,6 +1246,8 @@ Module GlobalMod
     Public Enum PressureAmbientLocationEnum
         UsePipeIndex
         UseElevation
+        PressureAmbientAtPipe = UsePipeIndex
+        PressureAmbientAtElevation = UseElevation
     End Enum
     
     Public Enum PressureTypeEnum
@@ -1449,6 +1520,12 @@ Module GlobalMod
         TankTypeInfinite = 0
         TankTypeFiniteOpen = 1
         TankTypeFiniteClosed = 2
+        ''' <summary>
+        ''' The names the tank code uses: the infinite reservoir stores no volume, the open finite
+        ''' tank does.
+        ''' </summary>
+        tanktypeNonVolStorageTypeTank = TankTypeInfinite
+        tanktypeVolumeStorageTypeTank = TankTypeFiniteOpen
     End Enum
     
     Public Enum TemperatureTypeEnum
@@ -1597,6 +1674,9 @@ Module GlobalMod
         cavitationModelNone = 0
         cavitationModelDVCM
         cavitationModelDGCM
+        None = cavitationModelNone
+        DiscreteBubbles = cavitationModelDVCM
+        ContinuousGas = cavitationModelDGCM
     End Enum
     
     Public Enum checkvalvedynperfType
@@ -1642,6 +1722,8 @@ Module GlobalMod
         costcalcDoNotCalc = 0
         costcalcPumpEnergy
         costcalcFullCost
+        costcalcBeforeOptimize = 3
+        costcalcFinal = 4
     End Enum
     
     Public Enum costreportOutputEnum
@@ -1677,6 +1759,12 @@ Module GlobalMod
         curvefittypePolynomial
         curvefittypeXYInterpolation
         curvefittypeLast
+        ''' <summary>
+        ''' Cubic spline and variable Kv against Reynolds number fits, numbered below the others so
+        ''' that curvefittypeLast stays the last of the general fits.
+        ''' </summary>
+        curvefittypeCubic = -7
+        curvefittypeVariableKvsRe = -8
     End Enum
     
     Public Enum customjctstatusEnum
@@ -1794,6 +1882,8 @@ Module GlobalMod
         elbowTypeUserSpecified
         elbowType3K
         elbowTypeEquivLength
+        DarbyThreeK = elbowType3K
+        DarbyEquivLength = elbowTypeEquivLength
     End Enum
     
     Public Enum equivLengthFittingTypeEnum
@@ -1809,6 +1899,11 @@ Module GlobalMod
         equivLengthLossTypeElbow90LR
         equivLengthLossTypeElbowUser
         equivLengthLossTypeElbowMax = 3
+        elbow_45 = equivLengthLossTypeElbow45
+        elbow_standard = equivLengthLossTypeElbow90Standard
+        elbow_longturn = equivLengthLossTypeElbow90LR
+        userDefined = equivLengthLossTypeElbowUser
+        tee_ = 4
     End Enum
     
     Public Enum equivLengthLossTypeTeeEnum
@@ -1822,6 +1917,10 @@ Module GlobalMod
         equivLengthLossTypeValveSwingCheck
         equivLengthLossTypeValveUser
         equivLengthLossTypeValveMax = 3
+        valve_butterfly = equivLengthLossTypeValveButterfly
+        valve_gate = equivLengthLossTypeValveGate
+        valve_swingcheck = equivLengthLossTypeValveSwingCheck
+        userDefined = equivLengthLossTypeValveUser
     End Enum
     
     Public Enum eventEnum
@@ -1965,6 +2064,19 @@ Module GlobalMod
         gePipeGridComboHTAreaRatio
         gePipeGridComboDivider
         gePipeMax = 13
+        ''' <summary>
+        ''' The names the pipe data code gives the same choices when it applies a global change.
+        ''' </summary>
+        geReplaceChange = gePipeGridComboReplace
+        geReplaceAllChange = gePipeGridComboReplaceAll
+        geSelectiveChangeApplication = gePipeGridComboAdd
+        geSelectiveChangeModify = gePipeGridComboUpdate
+        geSelectiveChangeRemove = gePipeGridComboRemove
+        geSelectiveChangeApplyOn = gePipeGridComboApply
+        geSelectiveChangeConvection = gePipeGridComboHTConvection
+        geSelectiveChangeConductivity = gePipeGridComboHTConductivity
+        geSelectiveChangeThickness = gePipeGridComboHTThickness
+        geSelectiveChangeAreaRatio = gePipeGridComboHTAreaRatio
     End Enum
     
     Public Enum gendebugEnum
@@ -2106,6 +2218,14 @@ Module GlobalMod
         lossModelDarby3K
         lossModelEquivLength
         lossModelSwingCheckValveWithIntertia
+        ''' <summary>
+        ''' The names the valve forms use for the same models.
+        ''' </summary>
+        K = lossModelKConstant
+        FixedCv = lossModelSpecific
+        FixedKv = lossModelKv_metric
+        CvVariable = lossModelCvPolynomial
+        KvVariable = lossModelKvPoly_metric
     End Enum
     
     Public Enum magnitudeValueTypeEnum
@@ -2121,6 +2241,40 @@ Module GlobalMod
         magnitudeEqualOrLessThan = 0
         magnitudeLessThan
         magnitudeNoMaximum
+        ''' <summary>
+        ''' Other names the checks use for the same three kinds: 0 lets the limit itself pass, 1
+        ''' rejects it, 2 sets no limit on that side.
+        ''' </summary>
+        Inclusive = 0
+        Exclusive = 1
+        NoLimit = 2
+        magnitudeValueTypeInclusive = 0
+        magnitudeValueTypeExclusive = 1
+        magnitudeValueTypeNone = 2
+        isGreaterThanOrEqualTo = 0
+        isGreaterThan = 1
+        isLessthanOrEqualTo = 0
+        greaterequal = 0
+        greaterthan = 1
+        MagLessThanOrEqual = 0
+        MagLessThan = 1
+        MagNone = 2
+        maxInclusive = 0
+        maxExclusive = 1
+        ExclusiveMinimum = 1
+        POSITIVE_MAG = 1
+        OPEN_INTERVAL_MAG = 1
+        magnitudeCanBeGreaterThan = 1
+        magnitudeCanBeEqualTo = 0
+        Absolute = 0
+        RESTRICTED_TO = 0
+        Zero = 0
+        Small = 1
+        dimensionlessValue = 0
+        velocityValue = 1
+        noNegValue = 2
+        NOT_FROM_DB = 2
+        notused = 2
     End Enum
     
     Public Enum materialimageEnum
@@ -2182,6 +2336,13 @@ Module GlobalMod
         optlevelCostInObjective
         optlevelContinous
         optlevelDiscrete
+        ''' <summary>
+        ''' The names the sizing code uses: cost left out, cost counted without resizing, and the
+        ''' size changed when the object is sized.
+        ''' </summary>
+        optlevelCostExclude = optlevelNone
+        optlevelCostIncludeCostNoResize = optlevelCostInObjective
+        optlevelCostChangeSizeIfOpt = optlevelDiscrete
     End Enum
     
     Public Enum optobjCostTypeEnum
@@ -2205,6 +2366,15 @@ Module GlobalMod
         ''' </summary>
         optobjCostTypeMaxEngineering = 13
         optobjCostTypeLastValue = 14
+        ''' <summary>
+        ''' Cost types of the sizing objective that take the free numbers.
+        ''' </summary>
+        optobjCostTypeNone = 0
+        optobjCostTypeFixedCost = 5
+        optobjCostTypeShippingCost = 6
+        optobjCostTypeFittingsLosses = 7
+        optobjCostTypePower = 8
+        optobjCostTypeReynoldsNumber = 15
     End Enum
     
     Public Enum outgroupEnum
@@ -2464,6 +2634,17 @@ Module GlobalMod
         septypeColon
         septypeNone
         septypeCRLF
+        ''' <summary>
+        ''' Other names the readers use: the comma (for fields written value first, and where
+        ''' either form is read), the blank and the tab.
+        ''' </summary>
+        sepComma = 0
+        COMMAsep = 0
+        sepType_ValueFirst = 0
+        sepOptional = 0
+        sepGeneral = 0
+        sepblank = 1
+        sepTab = 2
     End Enum
     
     Public Enum slrSlurryTypeEnum

@@ -209,4 +209,292 @@ Partial Module GlobalMod
     End Enum
 #End Region
 
+    ' Enums the program's junction, pipe, sizing and goal seek code names through GlobalMod, numbered
+    ' in the order the code lists them.
+    Public Enum darby3KresistanceLossTypeElbowEnum
+        thread_std = 0
+        thread_lr = 1
+        flange_weld_rD1 = 2
+        flange_weld_rD2 = 3
+        flange_weld_rD4 = 4
+        flange_weld_rD6 = 5
+        miter1weld = 6
+        miter2weld = 7
+        miter3weld = 8
+        thread_std_45 = 9
+        thread_lr_45 = 10
+        miter1weld_45 = 11
+        miter2weld_45 = 12
+        thread_rbend_180 = 13
+        flange_rbend_180 = 14
+        all_rbend_180 = 15
+        userDefined = 16
+    End Enum
+
+    Public Enum darby3KresistanceLossTypeValveEnum
+        angle_45 = 0
+        angle_90 = 1
+        glove_std = 2
+        plug_branch = 3
+        plug_straight = 4
+        plug_threeway = 5
+        gate_std = 6
+        ball_std = 7
+        diaph_dam = 8
+        swingCheck = 9
+        liftCheck = 10
+        userDefined = 11
+    End Enum
+
+    ''' <summary>
+    ''' Unit families by their UnitFamily index (SetUpUnitArray). Head and elevation are lengths;
+    ''' rotational speed is kept with the time inverse units.
+    ''' </summary>
+    Public Enum UnitFamilyEnum
+        ufHEAD = 0
+        ufVOLUME = 2
+        ufVELOCITY = 3
+        ufFLOW = 4
+        ufMASSFLOW = 5
+        ufPRESSURE = 6
+        ufPRESSURE_DIFF = 11
+        ufTIME = 24
+        ufROT_SPEED = 39
+        UnitOrder_Head = 0
+        UnitOrder_MassFlow = 5
+        UnitOrder_Pressure = 6
+        UnitOrder_Temperature = 7
+        UnitOrder_SquaredPressure = 11
+        unifamMoney = 20
+        unitsfamilytime = 24
+        FlowCoefficient = 31
+        KFactor = 40
+    End Enum
+
+    Public Enum gscObjCommandEnum
+        gscObjCmdPipe = 0
+        gscObjCmdJunc_Boundary = 1
+        gscObjCmdJunc_CheckValve = 2
+        gscObjCmdJunc_ControlValve = 3
+        gscObjCmdJunc_FlowKnown = 4
+        gscObjCmdJunc_GenericComp = 5
+        gscObjCmdJunc_HeatExch = 6
+        gscObjCmdJunc_Orifice = 7
+        gscObjCmdJunc_PressureKnown = 8
+        gscObjCmdJunc_Pump = 9
+        gscObjCmdJunc_ReliefValve = 10
+        gscObjCmdJunc_Tank = 11
+        gscObjCmdJunc_Screen = 12
+        gscObjCmdJunc_Spray = 13
+        gscObjCmdJunc_ThreeWayValve = 14
+        gscObjCmdJunc_Valve = 15
+        gscObjCmdJunc_Venturi = 16
+    End Enum
+
+    Public Enum redPortEnum
+        redportAngleValveType1 = 0
+        redportAngleValveType2 = 1
+        redportAngleValveType3 = 2
+        redportBallValve = 3
+        redportGateValveType1 = 4
+        redportGateValveType2 = 5
+        redportGlobeValveType1 = 6
+        redportGlobeValveType2 = 7
+        redportPlugType1 = 8
+        redportPlugType2 = 9
+        redportPlugType3 = 10
+    End Enum
+
+    Public Enum ColumnEnum
+        Pipe_Pressure_Stag = 0
+        Pipe_Pressure_Static = 1
+        Pipe_MassFlow = 2
+        Pipe_Temperature_Static = 3
+        Pipe_Volumetric_flow = 4
+        Pipe_OutletVelocity = 5
+        Pipe_Pressure_Total = 6
+        Pipe_Velocity = 7
+    End Enum
+
+    Public Enum RoughTypeEnum
+        e = 0
+        eRelative = 1
+        Absolute = 2
+        CHazen = 3
+        FrictionFactor = 4
+        Frictionless = 5
+        SpecifiedFF = 6
+        HCFF = 7
+        Resistance = 8
+    End Enum
+
+    Public Enum lossTypeEnum
+        losstypeCoefficient = 0
+        losstypeCvTable = 1
+        losstypeCv_Coeff = 2
+        losstypeKvTable = 3
+        losstypeKv_Coeff = 4
+        losstypeKTable = 5
+        lossTypeCv = 6
+        lossTypeKv = 7
+        lossTypeLinLossCoeff = 8
+        lossTypeCvLoss = 9
+        lossTypeKvLoss = 10
+        lossTypeCvDarby = 11
+        lossTypeEquivLength = 12
+        lossTypeResistanceCurve = 13
+    End Enum
+
+    Public Enum CheckValveBaseAreaEnum
+        checkvalveBaseAreaLargest = 0
+        checkvalveBaseAreaSmallest = 1
+        checkvalveBaseAreaUpstream = 2
+        checkvalveBaseAreaDownstream = 3
+        checkvalveBaseAreaSpecified = 4
+        checkvalveBaseAreaSpecifiedDiameter = 5
+    End Enum
+
+    Public Enum BaseAreaType
+        UpstreamPipe = 0
+        DownstreamPipe = 1
+        UserDef = 2
+        UserDef_Diameter = 3
+        UpstreamPipeReduced = 4
+        DownstreamPipeReduced = 5
+    End Enum
+
+    Public Enum AreaTypesEnum
+        AREA_LOCAL_AREA = 0
+        AREA_LOCAL_RADIUS = 1
+        AREA_USE_UPSTREAM_AREA = 2
+        AREA_USE_DOWNSTREAM_AREA = 3
+        AREA_LOCAL_DIAMETER = 4
+        AREA_LOCAL_PERIMETER = 5
+    End Enum
+
+    Public Enum OptimizeCode
+        Optimized_AutoSize = 0
+        Optimized_Cost = 1
+        Optimized_CostReportOnly = 2
+    End Enum
+
+    Public Enum transientCondEnum
+        ExitPressure = 0
+        ExitTemp = 1
+    End Enum
+
+    Public Enum optPipeRoughMethodEnum
+        optLiquid_eps = 0
+        optGas_eps = 1
+        optAGA_eps = 2
+        optLiquid_DesignF = 3
+        optGas_DesignF = 4
+    End Enum
+
+    Public Enum percentEnum
+        Variable = 0
+        Known = 1
+    End Enum
+
+    Public Enum SpecialConditionType
+        None = 0
+        FailOpen = 1
+        FailClose = 2
+        Inactive = 3
+    End Enum
+
+    Public Enum optObjMinmaxFlagEnum
+        optObjMin = 0
+    End Enum
+
+    Public Enum optGSCNormalizationEnum
+        optGSCNormalizeOn = 0
+        optGSCNormalizeOff = 1
+        optGSCNormalizeWeighted = 2
+        optGSCNormalizeNone = 3
+    End Enum
+
+    Public Enum optCVValveTypeEnum
+        optCVFlowControl = 0
+        optCVPressureReducing = 1
+        optCVPressureSustaining = 2
+        optCVBackPressure = 3
+    End Enum
+
+    Public Enum optOptimizeLevelEnum
+        optOptimizeNone = 0
+        optOptimizeOther = 1
+        optOptimizeMaximum = 2
+        optLvlDiscrete = 3
+    End Enum
+
+    Public Enum optGoalSeekMethodEnum
+        optGoalSeekLeastSquaresValidation = 0
+        optGoalSeekLeastSquaresAll = 1
+    End Enum
+
+    Public Enum ListSelectConst
+        SelectAll = 0
+        SelectNone = 1
+        SelectInvert = 2
+    End Enum
+
+    Public Enum DBType
+        dbCommercialDB = 0
+        dbCECalc = 1
+        dbCProps = 2
+    End Enum
+
+    Public Enum CheckValveTransient
+        checkvalveOpeningTransient = 0
+        checkvalveClosingTransient = 1
+    End Enum
+
+    Public Enum NodeEnum
+        Valve = 0
+    End Enum
+
+    Public Enum vLossTypeEnum
+        vKnown = 0
+    End Enum
+
+    Public Enum datatypeconstants
+        datatypeTime = 0
+    End Enum
+
+    Public Enum TransientType
+        TimeData = 0
+        SingleEventData = 1
+        CyclicEventData = 2
+    End Enum
+
+    Public Enum junctionconditionEnum
+        jctConditionNONE = 0
+        jctConditionCLOSED = 1
+    End Enum
+
+    Public Enum transientSpecialConditionsEnum
+        TransientSpecialConditionsNone = 0
+        TransientSpecialConditionsIgnore = 1
+    End Enum
+
+    Public Enum optControlTypeEnum
+        optCTFlow = 0
+        optCTVolumetricFlow = 1
+    End Enum
+
+    Public Enum optPumpTypeEnum
+        optHydraulicLiquid = 0
+        optHydraulicGas = 1
+    End Enum
+
+    Public Enum optImpellerVariationEnum
+        optIVImpellerRatio = 0
+        optIVImpellerSize = 1
+    End Enum
+
+    Public Enum optLossTypeEnum
+        optLCd = 0
+    End Enum
+
 End Module

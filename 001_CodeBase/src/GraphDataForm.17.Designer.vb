@@ -62,8 +62,8 @@ Partial Class GraphDataForm
     Public WithEvents cmb_XTSParameterY2 As CodeBase.AFTComboBox
     Public WithEvents cmb_XTSY2Units As CodeBase.AFTComboBox
     Friend WithEvents pnl_XTSParameterY As System.Windows.Forms.Panel
-    Friend WithEvents tvw_TransientPipeParameters As GraphDatMultiGraph
-    Friend WithEvents tvw_TransientJunctionParameters As GraphDatMultiGraph
+    Friend WithEvents tvw_TransientPipeParameters As GraphDataMultiGraph_Form
+    Friend WithEvents tvw_TransientJunctionParameters As GraphDataMultiGraph_Form
     Friend WithEvents pnl_ProfileAnimate As System.Windows.Forms.Panel
     Friend WithEvents Opt_ProfileAnimateSolver As System.Windows.Forms.RadioButton
 End Class

@@ -18,7 +18,7 @@ Partial Class GraphDataForm
     Friend WithEvents tl_TransientPipeTimes As System.Windows.Forms.TableLayoutPanel
     Public WithEvents lbl_TransientJunctionTimes As System.Windows.Forms.Label
     Friend WithEvents tl_TransientJunctionTimes As System.Windows.Forms.TableLayoutPanel
-    Friend WithEvents tvw_ProfileParameters As GraphDatMultiGraph
+    Friend WithEvents tvw_ProfileParameters As GraphDataMultiGraph_Form
     Friend WithEvents tl_ForcesTimes As System.Windows.Forms.TableLayoutPanel
     Public WithEvents lbl_ForcesTimes As System.Windows.Forms.Label
     Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
@@ -44,7 +44,7 @@ Partial Class GraphDataForm
     Friend WithEvents Panel10 As System.Windows.Forms.Panel
     Friend WithEvents Label3 As System.Windows.Forms.Label
     Friend WithEvents Label5 As System.Windows.Forms.Label
-    Friend WithEvents tvw_XTSParameters As GraphDatMultiGraph
+    Friend WithEvents tvw_XTSParameters As GraphDataMultiGraph_Form
     Friend WithEvents lbl_XTSTimes As System.Windows.Forms.Label
     Friend WithEvents tl_XTSTimes As System.Windows.Forms.TableLayoutPanel
     Friend WithEvents lbl_Stacked As System.Windows.Forms.Label

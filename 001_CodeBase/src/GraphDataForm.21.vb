@@ -189,7 +189,7 @@ Partial Friend Class GraphDataForm
         With cmb_ProfileParameters
             .AFTList.Clear()
             tvw_ProfileParameters.ParametersClear()
-            tvw_ProfileParameters.AFTDefaultParameter = 12
+            tvw_ProfileParameters.RENVEVIADefaultParameter = 12
             For Index = 0 To NumPipeProfileParameters - 1
                 LoadString = LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, PipeProfileParameters(Index).Description, "", "", "", "")
                 ' The item value is the index into PipeProfileParameters. The same index goes to
@@ -250,15 +250,15 @@ Partial Friend Class GraphDataForm
         ' Maximum, minimum and steady-state views are shown only for transient XTS analysis.
         ' Design alerts are shown in every case.
         If FORMMDI.AnalysisType = analysisTypeEnum.analysisTypeTransientXTS Then
-            tvw_ProfileParameters.AFTShowMaximum = True
-            tvw_ProfileParameters.AFTShowMinimum = True
-            tvw_ProfileParameters.AFTShowSteadyState = True
-            tvw_ProfileParameters.AFTShowDesignAlerts = True
+            tvw_ProfileParameters.RENVEVIAShowMaximum = True
+            tvw_ProfileParameters.RENVEVIAShowMinimum = True
+            tvw_ProfileParameters.RENVEVIAShowSteadyState = True
+            tvw_ProfileParameters.RENVEVIAShowDesignAlerts = True
         Else
-            tvw_ProfileParameters.AFTShowMaximum = False
-            tvw_ProfileParameters.AFTShowMinimum = False
-            tvw_ProfileParameters.AFTShowSteadyState = False
-            tvw_ProfileParameters.AFTShowDesignAlerts = True
+            tvw_ProfileParameters.RENVEVIAShowMaximum = False
+            tvw_ProfileParameters.RENVEVIAShowMinimum = False
+            tvw_ProfileParameters.RENVEVIAShowSteadyState = False
+            tvw_ProfileParameters.RENVEVIAShowDesignAlerts = True
         End If
 
     End Sub

@@ -33,6 +33,15 @@ Partial Friend Class GraphDataForm
         ''' </summary>
         formusageGraphMax = formusagePFA
         formusageAll
+        ''' <summary>
+        ''' A graph set with no graph type: its series were added to the graph (imported data,
+        ''' multi-scenario graphs) rather than generated from a tab of this form.
+        ''' </summary>
+        formusageUNDEFINED = -1
+        formusageNone = formusageUNDEFINED
+        AddOnly = formusageUNDEFINED
+        ''' <summary>The pump versus system graph, under the name the pump colour code uses.</summary>
+        usePumpGraph = formusagePumpSystemCurve
     End Enum
 
 
@@ -53,7 +62,7 @@ Partial Friend Class GraphDataForm
         ''' </summary>
         grdForceSetGraphColMax = grdForceSetGraphColAmbientPressure
     End Enum
-    Private Structure JctInfo
+    Friend Structure JctInfo
         ''' <summary>
         ''' Kept as a string but compared directly with integer junction tags in
         ''' GetPumpDataIndexFromJctTag.

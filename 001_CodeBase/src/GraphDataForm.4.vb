@@ -8,7 +8,6 @@ Imports VB = Microsoft.VisualBasic
 Partial Friend Class GraphDataForm
     Inherits System.Windows.Forms.Form
 
-    Private Property DirtySet As Boolean
 
 #Region "Transient Object Combo Boxes"
 

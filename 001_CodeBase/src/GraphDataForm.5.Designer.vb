@@ -110,7 +110,7 @@ Partial Class GraphDataForm
         Me.pnl_TransientPipeY1 = New System.Windows.Forms.Panel
         Me.cmb_TransientPipeParameters = New AFTComboBox
         Me.cmb_TransientPipeYUnits = New AFTComboBox
-        Me.tvw_TransientPipeParameters = New GraphDatMultiGraph
+        Me.tvw_TransientPipeParameters = New GraphDataMultiGraph_Form
         Me.tl_TransientPipe = New RENVEVIATableLayout
         Me.cmb_TransientPipeXUnits = New AFTComboBox
         Me.tl_TransientPipeTimes = New System.Windows.Forms.TableLayoutPanel
@@ -148,7 +148,7 @@ Partial Class GraphDataForm
         Me.pnl_TransientJctY1 = New System.Windows.Forms.Panel
         Me.cmb_TransientJunctionsParameter = New AFTComboBox
         Me.cmb_TransientJunctionsYUnits = New AFTComboBox
-        Me.tvw_TransientJunctionParameters = New GraphDatMultiGraph
+        Me.tvw_TransientJunctionParameters = New GraphDataMultiGraph_Form
         Me.RenveviaTableLayout2 = New RENVEVIATableLayout
         Me.chk_TransientJunctionsDesignAlerts = New System.Windows.Forms.CheckBox
         Me.tl_TransientJunctionTimes = New System.Windows.Forms.TableLayoutPanel
@@ -176,7 +176,7 @@ Partial Class GraphDataForm
         Me.lbl_TransientJunctionsTimeFrame = New System.Windows.Forms.Label
         Me.tab_Profile = New DevExpress.XtraTab.XtraTabPage
         Me.pnl_Profile = New System.Windows.Forms.Panel
-        Me.tvw_ProfileParameters = New GraphDatMultiGraph
+        Me.tvw_ProfileParameters = New GraphDataMultiGraph_Form
         Me.tl_Profile = New RENVEVIATableLayout
         Me.Label1 = New System.Windows.Forms.Label
         Me.pnl_ProfileParameterY2 = New System.Windows.Forms.Panel
@@ -280,7 +280,7 @@ Partial Class GraphDataForm
         Me.lbl_SolutionsParameters = New System.Windows.Forms.Label
         Me.tab_XTS = New DevExpress.XtraTab.XtraTabPage
         Me.pnl_XTS = New System.Windows.Forms.Panel
-        Me.tvw_XTSParameters = New GraphDatMultiGraph
+        Me.tvw_XTSParameters = New GraphDataMultiGraph_Form
         Me.tl_XTS = New RENVEVIATableLayout
         Me.tl_XTSTimes = New System.Windows.Forms.TableLayoutPanel
         Me.txt_XTSTimeRangeStop = New System.Windows.Forms.TextBox

@@ -508,12 +508,12 @@ Partial Class GraphDataForm
         '
         'tvw_TransientPipeParameters
         '
-        Me.tvw_TransientPipeParameters.AFTDefaultParameter = 2
-        Me.tvw_TransientPipeParameters.AFTNeedsChecks = False
-        Me.tvw_TransientPipeParameters.AFTShowDesignAlerts = True
-        Me.tvw_TransientPipeParameters.AFTShowMaximum = False
-        Me.tvw_TransientPipeParameters.AFTShowMinimum = False
-        Me.tvw_TransientPipeParameters.AFTShowSteadyState = False
+        Me.tvw_TransientPipeParameters.RENVEVIADefaultParameter = 2
+        Me.tvw_TransientPipeParameters.RENVEVIANeedsChecks = False
+        Me.tvw_TransientPipeParameters.RENVEVIAShowDesignAlerts = True
+        Me.tvw_TransientPipeParameters.RENVEVIAShowMaximum = False
+        Me.tvw_TransientPipeParameters.RENVEVIAShowMinimum = False
+        Me.tvw_TransientPipeParameters.RENVEVIAShowSteadyState = False
         Me.tvw_TransientPipeParameters.BackColor = System.Drawing.Color.DarkGray
         Me.tvw_TransientPipeParameters.Dock = System.Windows.Forms.DockStyle.Top
         Me.tvw_TransientPipeParameters.Location = New System.Drawing.Point(3, 4)

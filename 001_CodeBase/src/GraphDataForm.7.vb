@@ -232,9 +232,9 @@ Partial Class GraphDataForm
 
                 'if no animation is selected must include a max/min/steady state parameter for profile item
                 If opt_ProfileAnimateNone.Checked = True And FORMMDI.AnalysisType = analysisTypeEnum.analysisTypeTransientXTS Then
-                    tvw_ProfileParameters.AFTNeedsChecks = True
+                    tvw_ProfileParameters.RENVEVIANeedsChecks = True
                 Else
-                    tvw_ProfileParameters.AFTNeedsChecks = False
+                    tvw_ProfileParameters.RENVEVIANeedsChecks = False
                 End If
 
                 ' IsValid is used here as the result of the parameter tree check, which the

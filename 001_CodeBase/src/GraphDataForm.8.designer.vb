@@ -408,12 +408,12 @@ Partial Class GraphDataForm
         '
         'tvw_TransientJunctionParameters
         '
-        Me.tvw_TransientJunctionParameters.AFTDefaultParameter = 0
-        Me.tvw_TransientJunctionParameters.AFTNeedsChecks = False
-        Me.tvw_TransientJunctionParameters.AFTShowDesignAlerts = True
-        Me.tvw_TransientJunctionParameters.AFTShowMaximum = False
-        Me.tvw_TransientJunctionParameters.AFTShowMinimum = False
-        Me.tvw_TransientJunctionParameters.AFTShowSteadyState = False
+        Me.tvw_TransientJunctionParameters.RENVEVIADefaultParameter = 0
+        Me.tvw_TransientJunctionParameters.RENVEVIANeedsChecks = False
+        Me.tvw_TransientJunctionParameters.RENVEVIAShowDesignAlerts = True
+        Me.tvw_TransientJunctionParameters.RENVEVIAShowMaximum = False
+        Me.tvw_TransientJunctionParameters.RENVEVIAShowMinimum = False
+        Me.tvw_TransientJunctionParameters.RENVEVIAShowSteadyState = False
         Me.tvw_TransientJunctionParameters.BackColor = System.Drawing.Color.DarkGray
         Me.tvw_TransientJunctionParameters.Dock = System.Windows.Forms.DockStyle.Top
         Me.tvw_TransientJunctionParameters.Location = New System.Drawing.Point(3, 4)

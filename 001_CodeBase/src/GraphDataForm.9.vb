@@ -95,7 +95,7 @@ Partial Friend Class GraphDataForm
 			nd.SetValue(tvw_XTSParameters.clParameter, DefaultParam)
 			If nd.Nodes.Count > 0 Then nd.Nodes(0).SetValue(tvw_XTSParameters.clParameter, DefaultParam)
 		Next
-		tvw_XTSParameters.AFTDefaultParameter = DefaultParam
+		tvw_XTSParameters.RENVEVIADefaultParameter = DefaultParam
 		tvw_XTSParameters.UnitsClear()
 		' Column 1 of each row holds the parameter ID. The unit type is looked up again per
 		' row because rows may come in a different order than the combo items.
@@ -179,10 +179,10 @@ Partial Friend Class GraphDataForm
 
 		' Max, min, steady-state and design-alert options are turned off before CheckUnits
 		' runs, so they don't affect that check.
-		tvw_XTSParameters.AFTShowMaximum = False
-		tvw_XTSParameters.AFTShowMinimum = False
-		tvw_XTSParameters.AFTShowSteadyState = False
-		tvw_XTSParameters.AFTShowDesignAlerts = False
+		tvw_XTSParameters.RENVEVIAShowMaximum = False
+		tvw_XTSParameters.RENVEVIAShowMinimum = False
+		tvw_XTSParameters.RENVEVIAShowSteadyState = False
+		tvw_XTSParameters.RENVEVIAShowDesignAlerts = False
 		tvw_XTSParameters.CheckUnits()
 
 	End Sub

@@ -252,7 +252,7 @@ Partial Friend Class GraphForm
         rect.Inflate(-6, -6)
         Dim bm As New Bitmap(rect.Width, rect.Height, System.Drawing.Imaging.PixelFormat.Format32bppRgb)
 
-        Dim gphics As Graphics = Graphics.FromImage(bm)
+        Dim gphics As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(bm)
 
         ' This copies pixels from the screen, so the panel must be on screen, and anything drawn
         ' over it ends up in the image.
@@ -277,7 +277,7 @@ Partial Friend Class GraphForm
         Next
 
         Dim bm As New Bitmap(width, height)
-        Dim gphic As Graphics = Graphics.FromImage(bm)
+        Dim gphic As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(bm)
         Dim brsh As New SolidBrush(Color.White)
 
         gphic.FillRectangle(brsh, 0, 0, width, height)

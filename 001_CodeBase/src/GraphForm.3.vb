@@ -19,28 +19,11 @@ Partial Friend Class GraphForm
 
 
     Friend Property docTabMain As DevExpress.XtraBars.Docking2010.Views.BaseDocument
-    Friend Property docGraphTiler As GraphTilerUC
     Friend Property DocPanel As DevExpress.XtraBars.Docking.DockPanel
 
-    Friend Property ErrorMessages As List(Of String)
-    Friend Property GraphGrTransObj As cGraphTransient
-    Friend Property GraphsAll As List(Of GraphForm)
-    Friend Property GraphsToAnimate As List(Of GraphForm)
 
-    Friend Property TimeLabelDecimals As Integer
-    Friend Property TimeLabelUnits As String
-    Friend Property TimeLabelFontSize As Integer
-    Friend Property TimeLabelLocX As Integer
-    Friend Property TimeLabelLocY As Integer
-    Friend Property TimeLabelShow As Boolean
 
-    Friend Property AutoScaleX As Boolean
-    Friend Property AutoScaleY As Boolean
-    Friend Property AutoScaleY2 As Boolean
 
-    Friend Property GraphFormatIndexes As List(Of Integer)
-    Friend Property PrintPReview As Boolean
-    Friend Property GenerationDetails As Object
 
     Public Sub TimeSettingsApply()
         ' Font family is kept and only the size is replaced by TimeLabelFontSize.
@@ -373,7 +356,6 @@ Partial Friend Class GraphForm
     End Sub
 
 
-    Friend Property JunctionLabels() As List(Of JunctionLabelData)
 
     ''' <summary>
     ''' Draws an orange line for each junction and a labelled point near the top of the Y range.
@@ -397,12 +379,12 @@ Partial Friend Class GraphForm
             ' Keyed by X value, so labels come out in ascending X order and only the first label
             ' at each X is used.
             Dim jutsDictionary As New SortedDictionary(Of Single, JunctionLabelData)
-            For Each jct In JunctionLabels
+            For Each jct As JunctionLabelData In JunctionLabels
                 If jutsDictionary.ContainsKey(jct.XValue) Then Continue For
                 jutsDictionary.Add(jct.XValue, jct)
             Next
 
-            For Each jct In jutsDictionary.Values
+            For Each jct As JunctionLabelData In jutsDictionary.Values
                 ' Entries with junction index 0 get no line or label.
                 If jct.JctIndex = 0 Then Continue For
 

@@ -137,9 +137,7 @@ Partial Friend Class GraphForm
         tempgraphset.Format.Annotations.Clear()
 
     End Sub
-    Friend Property SeriesPipesAndSections As List(Of PipeAndSection)
 
-    Friend Property PFARecords As List(Of SeriesAndPointIndex)
 
     Public Sub AddPFARecords()
     End Sub

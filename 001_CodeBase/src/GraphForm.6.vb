@@ -34,7 +34,7 @@ Partial Friend Class GraphForm
             GraphHeader.Text = GraphHeader.Tag 'Back to Default
             ' A font built from only a family name and size is Regular, so a reset drops bold and
             ' italic.
-            GraphSetFonts(GraphAreaEnum.Header, New Drawing.Font(defaultGraphFont.FontFamily.Name, fontHeadSize))
+            GraphSetFonts(GraphAreaEnum.Header, New System.Drawing.Font(defaultGraphFont.FontFamily.Name, fontHeadSize))
             GraphHeader.Alignment = StringAlignment.Center
         End If
 
@@ -42,7 +42,7 @@ Partial Friend Class GraphForm
         If area = GraphAreaEnum.Graph Or area = GraphAreaEnum.XAxis Then
             GraphAxisX.Title.Alignment = StringAlignment.Center
             GraphAxisX.Title.Visibility = DefaultBoolean.True
-            GraphSetFonts(GraphAreaEnum.XAxis, New Drawing.Font(defaultGraphFont.FontFamily.Name, fontAxisSize))
+            GraphSetFonts(GraphAreaEnum.XAxis, New System.Drawing.Font(defaultGraphFont.FontFamily.Name, fontAxisSize))
             If GraphAxisX.Title.Tag Is Nothing Then
             Else
                 GraphAxisX.Title.Text = CType(GraphAxisX.Title.Tag, String)
@@ -78,7 +78,7 @@ Partial Friend Class GraphForm
         If area = GraphAreaEnum.Graph Or area = GraphAreaEnum.YAxis Then
             GraphAxisY.Title.Alignment = StringAlignment.Center
             GraphAxisY.Title.Visibility = DefaultBoolean.True
-            GraphSetFonts(GraphAreaEnum.YAxis, New Drawing.Font(defaultGraphFont.FontFamily.Name, fontAxisSize))
+            GraphSetFonts(GraphAreaEnum.YAxis, New System.Drawing.Font(defaultGraphFont.FontFamily.Name, fontAxisSize))
             If GraphAxisY.Title.Tag Is Nothing Then
             Else
                 GraphAxisY.Title.Text = CType(GraphAxisY.Title.Tag, String)
@@ -107,7 +107,7 @@ Partial Friend Class GraphForm
         'Now do y2-axis, first the title
         If area = GraphAreaEnum.Graph Or area = GraphAreaEnum.YAxis2 Then
             GraphAxisY2.Title.Alignment = StringAlignment.Center
-            GraphSetFonts(GraphAreaEnum.YAxis2, New Drawing.Font(defaultGraphFont.FontFamily.Name, fontAxisSize))
+            GraphSetFonts(GraphAreaEnum.YAxis2, New System.Drawing.Font(defaultGraphFont.FontFamily.Name, fontAxisSize))
             GraphAxisY2.Title.Text = CType(GraphAxisY2.Title.Tag, String)
             GraphAxisY2.Title.Visibility = DefaultBoolean.True
             'Now do Y-range
@@ -139,7 +139,7 @@ Partial Friend Class GraphForm
         If area = GraphAreaEnum.Graph Or area = GraphAreaEnum.Legend Then
             GRA_Data.Legend.AlignmentHorizontal = LegendAlignmentHorizontal.Right
             GRA_Data.Legend.AlignmentVertical = LegendAlignmentVertical.Bottom
-            GraphSetFonts(GraphAreaEnum.Legend, New Drawing.Font(defaultGraphFont.FontFamily.Name, fontScaleSize))
+            GraphSetFonts(GraphAreaEnum.Legend, New System.Drawing.Font(defaultGraphFont.FontFamily.Name, fontScaleSize))
             ' The toolbar check states are set together with the legend settings so the two stay
             ' in step.
             tb_GR_Legend.Checked = True
@@ -162,7 +162,7 @@ Partial Friend Class GraphForm
                 GRA_Data.Legend.Direction = LegendDirection.LeftToRight
                 GRA_Data.Legend.AlignmentHorizontal = LegendAlignmentHorizontal.Center
                 GRA_Data.Legend.AlignmentVertical = LegendAlignmentVertical.Top
-                GraphSetFonts(GraphAreaEnum.Legend, New Drawing.Font(defaultGraphFont.FontFamily.Name, 10))
+                GraphSetFonts(GraphAreaEnum.Legend, New System.Drawing.Font(defaultGraphFont.FontFamily.Name, 10))
             Else
                 GRA_Data.Legend.Direction = LegendDirection.TopToBottom
             End If
@@ -173,7 +173,7 @@ Partial Friend Class GraphForm
         If area = GraphAreaEnum.Graph Or area = GraphAreaEnum.TimeLabel Then
             ' The Integer 1 is converted to the text "1".
             lblTimeDecimals.Text = 1
-            lblAnimation.Font = New Drawing.Font(lblAnimation.Font.FontFamily.Name, 14)
+            lblAnimation.Font = New System.Drawing.Font(lblAnimation.Font.FontFamily.Name, 14)
             ' The label position and the stored TimeLabelLocX/Y get the same value so they stay in
             ' step. UpdateTime runs only after both are set.
             lblAnimation.Location = New Point(99999, 99999)
@@ -397,15 +397,15 @@ Partial Friend Class GraphForm
 
         Select Case cmGraphObject.Text
             Case "Legend"
-                GraphSetFonts(GraphAreaEnum.Legend, New Drawing.Font(GRA_Data.Legend.Font.FontFamily.Name, CType(tbL.Value, Single), GRA_Data.Legend.Font.Style))
+                GraphSetFonts(GraphAreaEnum.Legend, New System.Drawing.Font(GRA_Data.Legend.Font.FontFamily.Name, CType(tbL.Value, Single), GRA_Data.Legend.Font.Style))
             Case "AxisX"
-                GraphSetFonts(GraphAreaEnum.XAxis, New Drawing.Font(GraphAxisX.Title.Font.FontFamily.Name, CType(tbL.Value, Single), GraphAxisX.Title.Font.Style))
+                GraphSetFonts(GraphAreaEnum.XAxis, New System.Drawing.Font(GraphAxisX.Title.Font.FontFamily.Name, CType(tbL.Value, Single), GraphAxisX.Title.Font.Style))
             Case "AxisY"
-                GraphSetFonts(GraphAreaEnum.YAxis, New Drawing.Font(GraphAxisY.Title.Font.FontFamily.Name, CType(tbL.Value, Single), GraphAxisY.Title.Font.Style))
+                GraphSetFonts(GraphAreaEnum.YAxis, New System.Drawing.Font(GraphAxisY.Title.Font.FontFamily.Name, CType(tbL.Value, Single), GraphAxisY.Title.Font.Style))
             Case "AxisY2"
-                GraphSetFonts(GraphAreaEnum.YAxis2, New Drawing.Font(GraphAxisY2.Title.Font.FontFamily.Name, CType(tbL.Value, Single), GraphAxisY2.Title.Font.Style))
+                GraphSetFonts(GraphAreaEnum.YAxis2, New System.Drawing.Font(GraphAxisY2.Title.Font.FontFamily.Name, CType(tbL.Value, Single), GraphAxisY2.Title.Font.Style))
             Case "Header"
-                GraphSetFonts(GraphAreaEnum.Header, New Drawing.Font(GraphHeader.Font.FontFamily.Name, CType(tbL.Value, Single), GraphHeader.Font.Style))
+                GraphSetFonts(GraphAreaEnum.Header, New System.Drawing.Font(GraphHeader.Font.FontFamily.Name, CType(tbL.Value, Single), GraphHeader.Font.Style))
 
         End Select
         lblFont.Text = CType(tbL.Value, String)

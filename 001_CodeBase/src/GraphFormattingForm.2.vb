@@ -365,4 +365,135 @@ Partial Friend Class GraphFormattingForm
 
     Private Sub txtHeader_TextChanged_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtHeader.TextChanged
     End Sub
+
+    Public Sub reInit()
+
+        ' When the form is hidden, only the layout is recalculated; data is reloaded on a later
+        ' call.
+        If Visible Then
+            loading = True
+            GetData()
+
+            frmLines.SetSeries(FORMGraphChild.GRA_Data)
+
+            If tab_LinesbyKey.PageVisible Then
+                frmLinesKey.SetSeries(Nothing)
+            End If
+
+            loading = True
+            LoadCombo()
+            TAB_Font.Invalidate()
+            Tab_Lines.Invalidate()
+            loading = False
+        End If
+        ResizeMe()
+    End Sub
+
+    ''' <summary>
+    ''' Used when formatting a master graph to allow selecting a child graph to format.
+    ''' </summary>
+    Public Sub LoadCombo()
+        Dim _Control As Control
+        cmb_Graph.Items.Clear()
+        ' Child graphs are inserted at index 0, so they appear in reverse control order with the
+        ' master graph last.
+        For Each _Control In FORMGraph.pnlMultiGraph.Controls
+            If TypeOf _Control Is GraphForm Then cmb_Graph.Items.Insert(0, _Control.Tag)
+        Next
+        cmb_Graph.Items.Add(FORMGraph.Tag)
+        ' If the child's tag is not in the list, SelectedIndex stays -1 and SetVisibleControls
+        ' shows every section.
+        cmb_Graph.SelectedItem = FORMGraphChild.Tag  ' Put the tag of the graph we are selecting for in the selected list
+        ' The graph picker is shown only when there is more than one graph to choose from.
+        If cmb_Graph.Items.Count > 1 Then
+            Panel1.Visible = True
+        Else
+            Panel1.Visible = False
+        End If
+        SetVisibleControls()
+    End Sub
+
+    Sub SetVisibleControls()
+        ' With a single graph or no selection, the title and X axis sections are all shown.
+        If cmb_Graph.Items.Count <= 1 Or cmb_Graph.SelectedIndex = -1 Then
+            pnlTitle.Visible = True
+            lblTitle.Visible = True
+            lblX.Visible = True
+            pnlX.Visible = True
+            lblXScale.Visible = True
+            pnlXScale.Visible = True
+        Else
+            ' The section is chosen from the tag text: "Bottom" shows the X axis only, "Top" shows
+            ' the title only, and any other tag shows neither. "Bottom" is tested first, so a tag
+            ' containing both words counts as bottom.
+            If cmb_Graph.SelectedItem.ToString.Contains("Bottom") Then
+                pnlTitle.Visible = False
+                lblTitle.Visible = False
+                lblX.Visible = True
+                pnlX.Visible = True
+                lblXScale.Visible = True
+                pnlXScale.Visible = True
+            ElseIf cmb_Graph.SelectedItem.ToString.Contains("Top") Then
+                pnlTitle.Visible = True
+                lblTitle.Visible = True
+                lblX.Visible = False
+                pnlX.Visible = False
+                lblXScale.Visible = False
+                pnlXScale.Visible = False
+            Else
+                pnlTitle.Visible = False
+                lblTitle.Visible = False
+                lblX.Visible = False
+                pnlX.Visible = False
+                lblXScale.Visible = False
+                pnlXScale.Visible = False
+            End If
+        End If
+        ' Restarts the highlight timer with its counter at zero.
+        Timecount = 0
+        TimHighlite.Start()
+        AftTableLayout1.PerformLayout()
+    End Sub
+
+
+    Friend Property Timecount As Integer
+        Get
+            Return _Timecount
+        End Get
+        Set(ByVal value As Integer)
+            _Timecount = value
+        End Set
+    End Property
+    ''' <summary>
+    ''' Unlike reInit, this runs even when the form is hidden and tolerates series editors that have
+    ''' not been created yet.
+    ''' </summary>
+    Public Sub reInitAll()
+        loading = True
+        GetData()
+        Try
+            If frmLines Is Nothing Then
+            Else
+                frmLines.SetSeries(FORMGraphChild.GRA_Data)
+            End If
+
+            If frmLinesKey Is Nothing Then
+            Else
+                If tab_LinesbyKey.PageVisible Then
+                    frmLinesKey.SetSeries(Nothing)
+                End If
+            End If
+
+            loading = True
+            LoadCombo()
+            TAB_Font.Invalidate()
+            Tab_Lines.Invalidate()
+            loading = False
+        Catch ex As Exception
+        End Try
+        ' Cleared again after the Try, so a swallowed exception cannot leave UpdateGraph blocked.
+        loading = False
+        ResizeMe()
+    End Sub
+
 End Class

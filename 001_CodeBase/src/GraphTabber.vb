@@ -26,6 +26,13 @@ Public Class GraphTabber
     End Sub
 
     ''' <summary>
+    ''' Builds the tab list (GraphTabInfos) and tab colours for the tabs open when the window loads.
+    ''' </summary>
+    Private Sub GraphTabber_Load(ByVal sender As Object, ByVal e As EventArgs)
+        SetTabStyles()
+    End Sub
+
+    ''' <summary>
     ''' retrieve and initialize a graph for the MDI window
     ''' </summary>
     Friend Function GetGraph() As GraphForm
@@ -359,7 +366,7 @@ Public Class GraphTabber
                     z.ParentKey = g.GraphGraphset.Name
                     z.StackedfromFolder = False
                     Dim sgl As List(Of GraphForm) = g.GetGraphs
-                    For Each sg In sgl
+                    For Each sg As GraphForm In sgl
                         If sg.GraphGraphset.ChangedFormat Then z.Changed = True
 
                     Next

@@ -51,7 +51,7 @@ Public Class GraphTilerUC
     ''' later graphs are stacked into the main graph when Stack is True, otherwise each gets a new
     ''' dock panel.
     ''' </summary>
-    Friend Sub LoadGraph(ByVal gr As GraphForm, ByVal Stack As Boolean)
+    Friend Sub LoadGraph(ByVal gr As GraphForm, Optional ByVal Stack As Boolean = False)
         Dim d As DockPanel
         If ActiveGraph Is Nothing Then
             GraphTilerMainUC1.Graph = gr

@@ -50,27 +50,27 @@ Public Class GuideDirectionBubble
 
         Select Case direction
             Case pointDirectionEnum.Down
-                pbRight.Image = AFTJunctionImages.ReplaceColor(My.Resources.guidedownarrowyellow, GuideSettings.DirectionBubbleArrowColor)
+                pbRight.Image = RENVEVIAJunctionImages.ReplaceColor(My.Resources.guidedownarrowyellow, GuideSettings.DirectionBubbleArrowColor)
                 pbRight.Dock = DockStyle.Bottom
                 ' The bubble's bottom edge sits at loc.Y, so the bubble appears above the point.
                 Me.Location = New Point(loc.X, loc.Y - Me.Height)
             Case pointDirectionEnum.Left
 
-                pbRight.Image = AFTJunctionImages.ReplaceColor(My.Resources.guideleftarrowyellow, GuideSettings.DirectionBubbleArrowColor)
+                pbRight.Image = RENVEVIAJunctionImages.ReplaceColor(My.Resources.guideleftarrowyellow, GuideSettings.DirectionBubbleArrowColor)
             Case pointDirectionEnum.RightBottom
 
-                pbRight.Image = AFTJunctionImages.ReplaceColor(My.Resources.guiderightarrowyellow, GuideSettings.DirectionBubbleArrowColor)
+                pbRight.Image = RENVEVIAJunctionImages.ReplaceColor(My.Resources.guiderightarrowyellow, GuideSettings.DirectionBubbleArrowColor)
                 pbRight.Dock = DockStyle.Bottom
                 ' The bubble's bottom edge sits 26 px below loc.Y.
                 Me.Location = New Point(loc.X, loc.Y - Me.Height + 26)
             Case pointDirectionEnum.LeftBottom
-                pbLeft.Image = AFTJunctionImages.ReplaceColor(My.Resources.guideleftarrowyellow, GuideSettings.DirectionBubbleArrowColor)
+                pbLeft.Image = RENVEVIAJunctionImages.ReplaceColor(My.Resources.guideleftarrowyellow, GuideSettings.DirectionBubbleArrowColor)
                 pbLeft.Dock = DockStyle.Bottom
                 pbRight.Visible = False
                 pbLeft.Visible = True
                 Me.Location = New Point(loc.X, loc.Y - Me.Height + 26)
             Case pointDirectionEnum.RightTop
-                pbRight.Image = AFTJunctionImages.ReplaceColor(My.Resources.guiderightarrowyellow, GuideSettings.DirectionBubbleArrowColor)
+                pbRight.Image = RENVEVIAJunctionImages.ReplaceColor(My.Resources.guiderightarrowyellow, GuideSettings.DirectionBubbleArrowColor)
                 pbRight.Dock = DockStyle.Top
                 Me.Location = loc
             Case pointDirectionEnum.None

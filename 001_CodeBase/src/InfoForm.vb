@@ -180,7 +180,14 @@ Friend Class InfoForm
 
         System.Windows.Forms.Cursor.Current = Cursors.Default
     End Sub
-    Public Sub ShowData(ByVal x As Integer, ByVal y As Integer, Optional ByVal BindListData As Boolean = True)
+    ' Centres the form on the screen's working area.
+    Public Sub ShowFormCenterScreen()
+        StartPosition = FormStartPosition.Manual
+        Top = CType(My.Computer.Screen.WorkingArea.Height / 2 - Height / 2, Integer)
+        Left = CType(My.Computer.Screen.WorkingArea.Width / 2 - Width / 2, Integer)
+    End Sub
+
+    Public Sub ShowData(Optional ByVal x As Integer = 0, Optional ByVal y As Integer = 0, Optional ByVal BindListData As Boolean = True)
         Dim CurrentCursor As System.Windows.Forms.Cursor
         Dim OldHeight As Single
         Dim NewHeight As Single

@@ -3,6 +3,8 @@ Option Strict Off
 Option Explicit On
 Imports C1.Win.C1FlexGrid
 Partial Module JUNCTION
+	' Units text of an undefined unit.
+	Private Const NONE_DEF As String = "None"
 	
 	
 	''' <summary>

@@ -42,7 +42,7 @@ Partial Friend Class MaterialEditForm
 
         ' The graph needs at least one curve-fit constant and known units for the property;
         ' failing either, the user gets a message and nothing opens.
-        If (PipeMaterialList.Item(varList).NumCurveFitConsts(PropType) = 0) Or (UnitsExist(PipeMaterialList.Item(varList).PropertyUnits(PropType)) = False) Then
+        If (PipeMaterialList(varList).NumCurveFitConsts(PropType) = 0) Or (UnitsExist(PipeMaterialList(varList).PropertyUnits(PropType)) = False) Then
             errString = Me.CMB_GraphPropertyTypes.Text + " not specified. Cannot show graph."
             MsgBox(errString, MsgBoxStyle.Information, AFTAppName)
             Exit Sub
@@ -57,7 +57,7 @@ Partial Friend Class MaterialEditForm
 
 
             With .LBL_Text_0
-                .Text = PipeMaterialList.Item(varList).Name
+                .Text = PipeMaterialList(varList).Name
             End With
 
             SetDefaultGraphStyle(.GRA_Curve)
@@ -65,44 +65,44 @@ Partial Friend Class MaterialEditForm
             ' plotted.
             .GRA_Curve.ChartGroups.Group0.ChartData.SeriesList.RemoveAll()
 
-            FitType = PipeMaterialList.Item(varList).CurveFitType(PropType)
+            FitType = PipeMaterialList(varList).CurveFitType(PropType)
 
-            buffer = "Temperature (" + PipeMaterialList.Item(varList).TemperatureUnits + ")"
+            buffer = "Temperature (" + PipeMaterialList(varList).TemperatureUnits + ")"
 
             Select Case FitType
                 Case 1
-                    .LBL_Text_1.Text = "Polynomial, " + GetPipeMaterialPropertyText(PropType, True) + " (" + PipeMaterialList.Item(varList).PropertyUnits(PropType) + ") vs. " + buffer
+                    .LBL_Text_1.Text = "Polynomial, " + GetPipeMaterialPropertyText(PropType, True) + " (" + PipeMaterialList(varList).PropertyUnits(PropType) + ") vs. " + buffer
                     .LBL_Text_2.Text = GetPipeMaterialPropertyText(PropType, True) + "(T) = a + bT + cT^2 + dT^3 + eT^4"
 
                     ' ConstValue holds five entries, so NumCurveFitConsts must not exceed 5 here.
-                    For constIndex = 0 To PipeMaterialList.Item(varList).NumCurveFitConsts(PropType) - 1
+                    For constIndex = 0 To PipeMaterialList(varList).NumCurveFitConsts(PropType) - 1
                         Select Case constIndex
                             Case 0
-                                .LBL_Text_3.Text = Chr(Asc("a") + constIndex) + ": " + ToSTR(PipeMaterialList.Item(varList)(PropType, constIndex))
+                                .LBL_Text_3.Text = Chr(Asc("a") + constIndex) + ": " + ToSTR(PipeMaterialList(varList)(PropType, constIndex))
                             Case 1
-                                .LBL_Text_4.Text = Chr(Asc("a") + constIndex) + ": " + ToSTR(PipeMaterialList.Item(varList)(PropType, constIndex))
+                                .LBL_Text_4.Text = Chr(Asc("a") + constIndex) + ": " + ToSTR(PipeMaterialList(varList)(PropType, constIndex))
                             Case 2
-                                .LBL_Text_5.Text = Chr(Asc("a") + constIndex) + ": " + ToSTR(PipeMaterialList.Item(varList)(PropType, constIndex))
+                                .LBL_Text_5.Text = Chr(Asc("a") + constIndex) + ": " + ToSTR(PipeMaterialList(varList)(PropType, constIndex))
                             Case 3
-                                .LBL_Text_6.Text = Chr(Asc("a") + constIndex) + ": " + ToSTR(PipeMaterialList.Item(varList)(PropType, constIndex))
+                                .LBL_Text_6.Text = Chr(Asc("a") + constIndex) + ": " + ToSTR(PipeMaterialList(varList)(PropType, constIndex))
                             Case 4
-                                .LBL_Text_7.Text = Chr(Asc("a") + constIndex) + ": " + ToSTR(PipeMaterialList.Item(varList)(PropType, constIndex))
+                                .LBL_Text_7.Text = Chr(Asc("a") + constIndex) + ": " + ToSTR(PipeMaterialList(varList)(PropType, constIndex))
                         End Select
 
-                        ConstValue(constIndex) = PipeMaterialList.Item(varList)(PropType, constIndex)
+                        ConstValue(constIndex) = PipeMaterialList(varList)(PropType, constIndex)
                     Next constIndex
                 Case 2
-                    .LBL_Text_1.Text = "X-Y Interpolated Data, " + GetPipeMaterialPropertyText(PropType, True) + " (" + PipeMaterialList.Item(varList).PropertyUnits(PropType) + ") vs. " + buffer
-                    RawDataSet = PipeMaterialList.Item(varList).RawDataSet
-                    dataColumn = PipeMaterialList.Item(varList).InterpolatedColumn(PropType)
+                    .LBL_Text_1.Text = "X-Y Interpolated Data, " + GetPipeMaterialPropertyText(PropType, True) + " (" + PipeMaterialList(varList).PropertyUnits(PropType) + ") vs. " + buffer
+                    RawDataSet = PipeMaterialList(varList).RawDataSet
+                    dataColumn = PipeMaterialList(varList).InterpolatedColumn(PropType)
             End Select
 
             With .GRA_Curve
                 .ChartArea.AxisX.Text = buffer
-                .ChartArea.AxisY.Text = GetPipeMaterialPropertyText(PropType, True) + " (" + PipeMaterialList.Item(varList).PropertyUnits(PropType) + ")"
+                .ChartArea.AxisY.Text = GetPipeMaterialPropertyText(PropType, True) + " (" + PipeMaterialList(varList).PropertyUnits(PropType) + ")"
 
-                maxT = PipeMaterialList.Item(varList).MaxTemp
-                minT = PipeMaterialList.Item(varList).MinTemp
+                maxT = PipeMaterialList(varList).MaxTemp
+                minT = PipeMaterialList(varList).MinTemp
 
                 ' Taking 0.000001 off the span makes N steps end just below maxT, so the last
                 ' point stays inside the loop. Example: minT 0, maxT 100, 50 points gives a step
@@ -281,7 +281,7 @@ Partial Friend Class MaterialEditForm
         ' The deepest selected level decides where the data set goes. The first argument to
         ' BuildMSTDataString below (2, 1, 0) matches that level.
         If typeIndex > 0 Then
-            pipe = PipeMaterialList.Item(materialIndex).PipeSize(sizeIndex).PipeType(typeIndex)
+            pipe = PipeMaterialList(materialIndex).PipeSize(sizeIndex).PipeType(typeIndex)
 
             With frm
                 .TXT_Material.Text = pipe.MaterialName
@@ -311,7 +311,7 @@ Partial Friend Class MaterialEditForm
 
         ElseIf sizeIndex > 0 Then
 
-            pipe = PipeMaterialList.Item(materialIndex).PipeSize(sizeIndex)
+            pipe = PipeMaterialList(materialIndex).PipeSize(sizeIndex)
 
             With frm
                 .TXT_Material.Text = pipe.MaterialName
@@ -321,7 +321,7 @@ Partial Friend Class MaterialEditForm
 
         ElseIf materialIndex > 0 Then
 
-            pipe = PipeMaterialList.Item(materialIndex)
+            pipe = PipeMaterialList(materialIndex)
 
             With frm
                 .TXT_Material.Text = pipe.Name
@@ -368,7 +368,7 @@ Partial Friend Class MaterialEditForm
         frm.SetupMSTEdit(5)
 
         If typeIndex > 0 Then
-            pipe = PipeMaterialList.Item(materialIndex).PipeSize(sizeIndex).PipeType(typeIndex)
+            pipe = PipeMaterialList(materialIndex).PipeSize(sizeIndex).PipeType(typeIndex)
 
             With frm
                 .TXT_Material.Text = pipe.MaterialName
@@ -389,7 +389,7 @@ Partial Friend Class MaterialEditForm
 
         ElseIf sizeIndex > 0 Then
 
-            pipe = PipeMaterialList.Item(materialIndex).PipeSize(sizeIndex)
+            pipe = PipeMaterialList(materialIndex).PipeSize(sizeIndex)
 
             With frm
                 .TXT_Material.Text = pipe.MaterialName
@@ -399,7 +399,7 @@ Partial Friend Class MaterialEditForm
 
         ElseIf materialIndex > 0 Then
 
-            pipe = PipeMaterialList.Item(materialIndex)
+            pipe = PipeMaterialList(materialIndex)
 
             With frm
                 .TXT_Material.Text = pipe.Name

@@ -338,6 +338,19 @@ Partial Module Optimization
         optMethodGAWithContinuousSLP = 8
         optMethodGAWithContinuousMPM = 9
         ''' <summary>
+        ''' Names of the same methods used by the solver setup: the gradient (DOT) methods run up to
+        ''' optVRDirection, the genetic algorithm from opMethodGA; optNone is no method.
+        ''' </summary>
+        optNone = 0
+        opMethodModifiedFeasibleDirections = optMethodMMFD
+        opMethodFound = optMethodMMFD
+        opMethodDavidonFletcherPowell = optMethodSLP
+        opMethodSCG = optMethodSQP
+        opMethodBroydonFletcherGoldfarbShanno = optMethodPenalty
+        opMethodGradeR = optMethodPenalty
+        optVRDirection = optMethodPenalty
+        opMethodGA = optMethodGA
+        ''' <summary>
         ''' optMethodMin and optMethodMax bound the valid range 1 to 9. Values 5 and above involve
         ''' the genetic algorithm.
         ''' </summary>
@@ -370,6 +383,7 @@ Partial Module Optimization
         tableUsageNone = 0
         tableUsageMultiplier = 1
         tableUsageCost = 2
+        tableUsageTime = 3
     End Enum
 
 End Module

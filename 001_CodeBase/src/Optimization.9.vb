@@ -127,7 +127,7 @@ Partial Module Optimization
                             If constraintIndex > 0 Then
                                 For k2 = 1 To TempConstraints.ConstraintSet(constraintIndex).NumConstraintParams
                                     With TempConstraints.ConstraintSet(constraintIndex)
-                                        If TempConstraints.ConstraintValidClosed(.Constraint(k2)) Then
+                                        If TempConstraints.ConstraintValidClosed(.ConstraintIndex(k2)) Then
                                             Violated = True
                                             Exit For
                                         End If
@@ -225,11 +225,11 @@ Partial Module Optimization
                             ' Parameters of one set occupy consecutive columns starting at
                             ' InputIndex.
                             ColNum = InputIndex(jctIndex) + k2 - 1
-                            s = TempConstraints.ConstraintTypeName(.Constraint(k2))
+                            s = TempConstraints.ConstraintTypeName(.ConstraintIndex(k2))
                             s = LanguageObj.GetLangString(LangGroupEnum.langgroupCONSTRAINTS, s, "", "", "", "")
                             ' The sign of the relation chooses the header prefix: negative shows
                             ' ">", positive shows "<", and zero shows no sign.
-                            Relation = TempConstraints(.Constraint(k2))
+                            Relation = TempConstraints(.ConstraintIndex(k2))
                             If Relation < 0 Then
                                 s = s & ControlChars.NewLine & "> " & CStr(.ConstraintValue(k2)) & " " & .ConstraintUnits(k2)
                             ElseIf Relation > 0 Then
@@ -278,16 +278,16 @@ Partial Module Optimization
                                 For k2 = 1 To .NumConstraintParams
                                     ColNum = InputIndex(jctIndex) + k2 - 1
                                     'Place the output value in the grid
-                                    If JctAdded(RowNum) = False Or TempConstraints.ConstraintValidClosed(.Constraint(k2)) Then 'Added to fix Issue 3920
+                                    If JctAdded(RowNum) = False Or TempConstraints.ConstraintValidClosed(.ConstraintIndex(k2)) Then 'Added to fix Issue 3920
 
-                                        ConstraintType = TempConstraints.ConstraintType(.Constraint(k2))
+                                        ConstraintType = TempConstraints.ConstraintType(.ConstraintIndex(k2))
                                         If UsingInputUnits Then
                                             ConstraintValue = GetConstraintInputValue(ConstraintType, .ConstraintValue(k2), .ConstraintUnits(k2))
                                             ConstraintUnits = "None"
                                         Else
                                             ConstraintValue = .ConstraintValue(k2)
                                             ConstraintUnits = .ConstraintUnits(k2)
-                                            ConstraintUnitType = TempConstraints.ConstraintUnitType(.Constraint(k2))
+                                            ConstraintUnitType = TempConstraints.ConstraintUnitType(.ConstraintIndex(k2))
                                         End If
                                         CalcConstraintValue_Arrow(ConstraintType, JctRow, ConstraintValue, .ConstraintUnits(k2), UsingInputUnits, ConstraintUnitType, ConstraintUnits, ViolationValue, ColorIndex, False)
 
@@ -435,7 +435,7 @@ Partial Module Optimization
                         s = LanguageObj.GetLangString(GlobalMod.LangGroupEnum.langgroupCONSTRAINTS, "Constraint Violated", "", "", "", "") & ": "
                         s = s & LanguageObj.GetLangString(GlobalMod.LangGroupEnum.langgroupGENERAL, "Junction", "", "", "", "") & JctObj(UnfiltIndex(RowNum)).NumberAndName(True, 1, False) & " -- "
                         With .ConstraintSet(HeaderIndex(ColNum))
-                            s = s & TempConstraints.ConstraintTypeName(.Constraint(ConstraintParamIndex(ColNum)))
+                            s = s & TempConstraints.ConstraintTypeName(.ConstraintIndex(ConstraintParamIndex(ColNum)))
 
                             If UsingInputUnits = False Then
                                 ViolationValue = OutputNumber(RowNum, ColNum)

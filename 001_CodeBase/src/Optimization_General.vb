@@ -4,22 +4,6 @@ Imports Northwoods.Go
 
 Partial Module Optimization
 
-#Region "  OptimizeCALC Module Variables"
-    ' This module contains all the variable declarations and the 
-    '   subroutines that are global to and referenced by the Optimization Module
-
-    Public PipeConstraints As CConstraintManager
-    Public PipeSizeRange() As PipeSizeRangeData
-    Public OptimizationData As OptimizationInfo
-
-
-    Private NumConstraints As Integer
-    Private NumDiscreteDesignVariables As Integer
-    Private DesignVariablePointer() As Integer
-
-
-#End Region
-
 #Region " Print out the generated constraints (aside from typical boundary constraints)"
     ''' <summary>
     ''' Builds one grid row per listed pipe and one column per constraint parameter of every set
@@ -148,7 +132,7 @@ Partial Module Optimization
                             ' sets has a parameter type for which ConstraintValidClosed is true.
                             ' The first such set ends the search.
                             For ParamIndx = 1 To PipeConstraints.ConstraintSet(ConstraintSetIndex).NumConstraintParams
-                                If (PipeConstraints.ConstraintValidClosed(PipeConstraints.ConstraintSet(ConstraintSetIndex).ConstraintTypeArray(ParamIndx))) Then
+                                If (PipeConstraints.ConstraintValidClosed(PipeConstraints.ConstraintSet(ConstraintSetIndex).ConstraintIndex(ParamIndx))) Then
                                     PrintPipeTemp = True
                                     Exit For
                                 End If
@@ -249,11 +233,11 @@ Partial Module Optimization
                     With .ConstraintSet(SetNum)
                         For ParamIndx = 1 To .NumConstraintParams
                             iCol = ConstraintSetStartRow(SetNum) + ParamIndx - 1
-                            ConstraintPointText = PipeConstraints.ConstraintTypeName(.ConstraintTypeArray(ParamIndx))
+                            ConstraintPointText = PipeConstraints.ConstraintTypeName(.ConstraintIndex(ParamIndx))
                             ConstraintPointText = LanguageObj.GetLangString(LangGroupEnum.langgroupCONSTRAINTS, ConstraintPointText)
                             ' The sign picks the bound symbol in the header: negative gives ">",
                             ' positive gives "<", and zero shows the value alone.
-                            ConstraintType2 = PipeConstraints(.ConstraintTypeArray(ParamIndx))
+                            ConstraintType2 = PipeConstraints(.ConstraintIndex(ParamIndx))
                             If ConstraintType2 < 0 Then
                                 ConstraintPointText = ConstraintPointText & vbNewLine & ">" & " " & .ConstraintValue(ParamIndx) & " " & .ConstraintUnits(ParamIndx)
                             ElseIf ConstraintType2 > 0 Then
@@ -299,15 +283,15 @@ Partial Module Optimization
                                 ' For closed pipes, only parameters whose type is valid when
                                 ' closed are evaluated. Every other cell is marked not applicable
                                 ' below.
-                                If Not PrintPipe(PipeIndex) Or PipeConstraints.ConstraintValidClosed(.ConstraintTypeArray(ParamIndx)) = True Then
-                                    ConstraintType = PipeConstraints.ConstraintType(.ConstraintTypeArray(ParamIndx))
+                                If Not PrintPipe(PipeIndex) Or PipeConstraints.ConstraintValidClosed(.ConstraintIndex(ParamIndx)) = True Then
+                                    ConstraintType = PipeConstraints.ConstraintType(.ConstraintIndex(ParamIndx))
                                     If PrintOutputWithFilledData Then
                                         ConstraintValue = GetConstraintInputValue(ConstraintType, .ConstraintValue(ParamIndx), .ConstraintUnits(ParamIndx))
                                         ValueUnits = "None" : UnitsCode = -1
                                     Else
                                         ConstraintValue = .ConstraintValue(ParamIndx)
                                         ValueUnits = .ConstraintUnits(ParamIndx)
-                                        UnitsCode = PipeConstraints.ConstraintUnitType(.ConstraintTypeArray(ParamIndx))
+                                        UnitsCode = PipeConstraints.ConstraintUnitType(.ConstraintIndex(ParamIndx))
                                     End If
 
 
@@ -459,7 +443,7 @@ Partial Module Optimization
                     ViolationString = LanguageObj.GetLangString(LangGroupEnum.langgroupCONSTRAINTS, "Constraint Violated") & ": " 'Performed translation on 10/18/05
                     ViolationString = ViolationString & LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Pipe") & " P" & ToSTR(NumPipesViolated(RowNum)) & " -- "
                     With PipeConstraints.ConstraintSet(SetNumber(iCol))
-                        ViolationString = ViolationString & PipeConstraints.ConstraintTypeName(.ConstraintTypeArray(ParamNumber(iCol)))
+                        ViolationString = ViolationString & PipeConstraints.ConstraintTypeName(.ConstraintIndex(ParamNumber(iCol)))
                         If Not PrintOutputWithFilledData Then
                             ConstraintValue = CviolatedValuesArray(RowNum, iCol)
                             ' Passing the value as its own minimum and maximum formats it on its

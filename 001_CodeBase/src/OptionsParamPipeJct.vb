@@ -133,3 +133,10 @@ Friend Class OptionsParamPipeJct
 
 
 End Class
+
+' ParameterData.ElevationSpecified: how a new junction's elevation is set.
+Friend Enum SpecifiedType
+    Unspecified = 0
+    Specified = 1
+    UseMostRecent = 2
+End Enum

@@ -260,7 +260,7 @@ Partial Class OptionsWkspGrid
     Public WithEvents OPT_Grid_Coarse As System.Windows.Forms.RadioButton
     Public WithEvents OPT_Grid_Fine As System.Windows.Forms.RadioButton
     Public WithEvents FRM_ShowGrid As System.Windows.Forms.GroupBox
-    Public WithEvents CMB_GridStyle As AFTComboBox
+    Friend WithEvents CMB_GridStyle As AFTComboBox
     Public WithEvents LBL_Sample_GridLine As System.Windows.Forms.Label
     Public WithEvents CHK_ShowGrid As System.Windows.Forms.CheckBox
     Public WithEvents LBL_GridStyle As System.Windows.Forms.Label

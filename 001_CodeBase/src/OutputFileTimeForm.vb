@@ -5,6 +5,13 @@ Friend Class OutputFileTimeForm
 	Inherits System.Windows.Forms.Form
 	
 	Public Cancelled As Boolean
+
+	' The output window's TransientFileDataType: all times of the last solution (0) or the time
+	' ranges listed in the grid (1).
+	Private Enum DataType
+		Specified = 0
+		UserSpecified = 1
+	End Enum
 	
 	Dim RowOnFocus As Integer
 	Dim ColOnFocus As Integer

@@ -539,7 +539,7 @@ Partial Friend Class OutputForm
         SetFontsize(Me, tb_ZoomGlobalTrack.Value / 100 * 8.25, 3)
         ' A Font's size cannot be changed in place, so the print format font is rebuilt with the
         ' same family.
-        PrintFormat.Font = New Drawing.Font(PrintFormat.Font.FontFamily, tb_ZoomGlobalTrack.Value / 100 * 8.25)
+        PrintFormat.Font = New System.Drawing.Font(PrintFormat.Font.FontFamily, tb_ZoomGlobalTrack.Value / 100 * 8.25)
         ' Shows the zoom as a whole percentage, such as "150%".
         RibbonButton1.Text = Format(tb_ZoomGlobalTrack.Value, "0") & "%"
 

@@ -96,6 +96,11 @@ Partial Friend Class OutputForm
 
     'Local Variables
     Public TransientFileDataType As Integer
+    ''' <summary>TransientFileDataType: the last solution at all its times, or the time ranges in TransientFileData.</summary>
+    Friend Enum TransientFileTypes
+        TransientFile_LastSolution = 0
+        TransientFile_UserSpecified = 1
+    End Enum
     ''' <summary>
     ''' Stays Nothing until a caller assigns it, so code reading transient data must allow for that.
     ''' </summary>

@@ -2,6 +2,22 @@ Option Compare Text
 
 Module PIPEMod
 
+    ''' <summary>
+    ''' The entry of the global edit grid's pipe combo list (gePipeGridComboListEnum) whose text
+    ''' GetGEPipeGridComboListText gives, or -1 for a text that is no entry.
+    ''' </summary>
+    Public Function GetGEPipeGridComboListEnum(ByVal ComboText As String) As Integer
+        Dim i As Integer
+
+        GetGEPipeGridComboListEnum = -1
+        For i = 0 To gePipeGridComboListEnum.gePipeMax
+            If ComboText = CommonStrings.GetGEPipeGridComboListText(i) Then
+                GetGEPipeGridComboListEnum = i
+                Exit Function
+            End If
+        Next i
+    End Function
+
     ' Pipe geometries (CPipe.Geometry), as GlobalMod.PipeGeomEnum; a pipe given by flow area and
     ' hydraulic diameter is non-cylindrical.
     Public Enum geometryEnum

@@ -3,6 +3,86 @@ Imports C1.Win.C1FlexGrid.Classic
 Partial Friend Class PipeForm
     Inherits System.Windows.Forms.Form
 
+    ' Heat transfer models (HeatTransferModel, the item values of CMB_HeatTransferModel): none
+    ' (list entry 0), ambient temperature, convection with the resistance grid, fixed heat
+    ' flux, fixed heat rate, and convection with the grid and a heat flux.
+    Private Const CHTMNone As Integer = 0
+    Private Const HTMAmbientTemp As Integer = 1
+    Private Const HTMHTCoeffHFix As Integer = 2
+    Private Const HTMInsulationRFix As Integer = 3
+    Private Const HTMInsulationRfixedHT As Integer = 4
+    Private Const HTMHTcoeffHFixedHT As Integer = 5
+
+    ' The models that show the resistance grid with layer thicknesses.
+    Private Enum HeatTransferModel
+        UseHTOne = HTMHTCoeffHFix
+        OuterInsulationUseHTOne = HTMHTcoeffHFixedHT
+    End Enum
+
+    ' Rows of GRD_HeatTransfer, which are the HTResistance indices: interior convection, the
+    ' conduction layers 2 to PipeMaxResistances (the single-layer insulation is layer 3), then
+    ' the exterior convection.
+    Private Const InteriorConvectionIndex As Integer = 1
+    Private Const InsulationIndex As Integer = 3
+    Private Const PipeMaxResistances As Integer = 5
+
+    ' Columns of GRD_HeatTransfer: applied check, conductivity source, conductivity, thickness,
+    ' heat transfer area ratio and convection coefficient.
+    Private Const CidHTApplied As Integer = 1
+    Private Const CidKSource As Integer = 2
+    Private Const CidK As Integer = 3
+    Private Const CidThickness As Integer = 4
+    Private Const CidHTAreaRatio As Integer = 5
+    Private Const CidHTCoeff As Integer = 6
+
+    Private Class DataEnum
+        Friend Enum Gcol_HT
+            Source = CidKSource
+            ConductivityUserDefined = CidK
+            Thickness = CidThickness
+            HTAreaRatio = CidHTAreaRatio
+            ConvectionCoefficient = CidHTCoeff
+        End Enum
+    End Class
+
+    ' Conductivity sources of a layer (ConductivitySourceType, the grid's source column): user
+    ' entered, the pipe type's insulation data sets, custom insulations. Interior convection
+    ' sources: user entered or the internal correlation.
+    Private Const CkUserEntered As Integer = 0
+    Private Const CkInsulationData As Integer = 1
+    Private Const CkCustomInsulation As Integer = 2
+    Private Const CkInternalModel As Integer = 1
+    Private Const UserInputIndex As Integer = CkUserEntered
+    Private Const SizeAndFittingIndex As Integer = CkInsulationData
+    Private Const CustomInputIndex As Integer = CkCustomInsulation
+
+    ' Insulation types of CMB_InsulationType (GetInsulationTypeText).
+    Private Const CidNone As Integer = 0
+    Private Const CidExternal As Integer = 1
+    Private Const CidInternal As Integer = 2
+
+    ' ParameterData.PreferredUnits entry of thicknesses (diameter units, as CMB_ThicknessUnits).
+    Private Const ThicknessPTypeIndex As Integer = DIAMETER_UNITS
+
+    ' Sizing and cost levels of OptimizeFlag (GlobalMod.optlevelEnum) for the option pairs of
+    ' TransferOptimizationData.
+    Private Enum PipeOptimizeEnum
+        DoNotOptimize_DoNotIncludeCost = optlevelEnum.optlevelNone
+        Optimize_UseAsDependentDesignCase = optlevelEnum.optlevelDependentDesignCase
+        DoNotOptimize_ReportCostOnly = optlevelEnum.optlevelCostReportOnly
+        DoNotOptimize_IncludeAllCosts = optlevelEnum.optlevelCostInObjective
+        Optimize_IncludeAllCosts = optlevelEnum.optlevelDiscrete
+    End Enum
+
+    ' The same levels as the loader names them; optTransient is a level no longer stored.
+    Private Enum pmpOPTOption
+        optNone = optlevelEnum.optlevelNone
+        optPipes = optlevelEnum.optlevelDependentDesignCase
+        optPipesInitial = optlevelEnum.optlevelCostReportOnly
+        optTransient = optlevelEnum.optlevelContinous
+        optPipesAll = optlevelEnum.optlevelDiscrete
+    End Enum
+
     ''' <summary>
     ''' Shows only the resistance at InsulationIndex, in the single-layer insulation controls. Size
     ''' and type become -1 when nothing is selected, and the data-source and data-name lists receive

@@ -14,6 +14,12 @@ Partial Friend Class PipeSameAsForm
 	''' </summary>
 	Public Cancelled As Boolean
 	
+	''' <summary>
+	''' Slot 0 of PipeObj and JctObj: the caller copies its object there before showing this dialog
+	''' and copies it back after OK, so OK writes the copied data into that slot.
+	''' </summary>
+	Private Const ObjectIndexCurrent As Integer = 0
+	
 	Private mvarTempPipe As CPipe
 	Private mvarTempJct As CJctCommon
 	

@@ -745,7 +745,7 @@ Module PrinterMod
                     Dim t1bitmap As New Bitmap(temprect.Width, _
                                                 temprect.Height, _
                                                 System.Drawing.Imaging.PixelFormat.Format32bppRgb)
-                    Dim g As Graphics = Graphics.FromImage(t1bitmap)
+                    Dim g As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(t1bitmap)
                     g.CopyFromScreen(CInt(pnt.X), CInt(pnt.Y), 0, 0, temprect.Size, CopyPixelOperation.SourceCopy)
                     Application.DoEvents()
                     FORMGraph.PrintPReview = False

@@ -9,6 +9,14 @@ Partial Friend Class PumpForm
     Implements JUNCTION.iSpecWinCurveData
     Implements JUNCTION.iCommonJunctionTransientform
 
+    ' ShowConfigCombos states, also compared with the Integer check flags such as
+    ' SystemData.ConstantDensity.
+    Private Const CB_FALSE As Boolean = False
+    Private Const CB_TRUE As Boolean = True
+
+    ' LoadConfigCombos: 0 loads the RPM combo, 1 the impeller combo for the current speed.
+    Private Const FORMLOAD_CONFIG_RPM_COMBO As Integer = 0
+
 
 #End Region
 

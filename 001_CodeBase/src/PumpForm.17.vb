@@ -17,13 +17,19 @@ Partial Friend Class PumpForm
 #End Region
 
     '------------------------------------------------------------------------------------------
+    ' Speed options of FRM_Speed, the Tag values of OPT_Speed_Fixed and OPT_Speed_Variable.
+    Private Enum pumpspeedEnum
+        pumpspeedFixed = 0
+        pumpspeedVariable = 1
+    End Enum
+
     Private Sub CheckVariableSpeedOnTab()
         With Me.TAB_VariableSpeed
             .Text = Trim(Me.TAB_VariableSpeed.Text)
             ' GetOption returns -1 when no speed option is checked; no Case matches then, so the
             ' tab image is left as it was.
             Select Case GetOption(Me.FRM_Speed, -1)
-                Case PumpModule.pumpspeedEnum.pumpspeedFixed
+                Case pumpspeedEnum.pumpspeedFixed
                     ' Only the exact text "100" counts as the default fixed speed. An empty box
                     ' also counts as default. Any other text, such as "100.0", marks the tab.
                     If Len(Me.TXT_Speed.Text) > 0 And _
@@ -32,7 +38,7 @@ Partial Friend Class PumpForm
                     Else
                         .ImageIndex = -1
                     End If
-                Case PumpModule.pumpspeedEnum.pumpspeedVariable
+                Case pumpspeedEnum.pumpspeedVariable
                     ' Variable speed always marks the tab, whatever the speed box holds.
                     .ImageIndex = 11
             End Select

@@ -3,6 +3,15 @@ Option Explicit On
 
 Module PUMPMod
 
+    ' Slurry de-rating methods of a pump (SlurryDerateMethod): 1 and 2 need the impeller size,
+    ' 3 takes the user's CH, CQ and CE factors.
+    Public Enum SolidsDerateMethod
+        None = 0
+        HICorrectionFactor = 1
+        Warman = 2
+        User_Defined = 3
+    End Enum
+
     ''' <summary>
     ''' Each DHData entry is a two-point segment. The second index picks the end. For the third
     ''' index, 1 holds a log10 flow that is interpolated against, and 2 holds the value read off.

@@ -309,7 +309,7 @@ Friend Class PumpOptimizationForm
         If mvarCurrentConstraintSet > 0 Then
             With PumpConstraints.ConstraintSet(mvarCurrentConstraintSet)
                 For j = 1 To .NumConstraintParams
-                    [ctype] = PumpConstraints.ConstraintType(.ConstraintID(j))
+                    [ctype] = PumpConstraints.ConstraintType(.ConstraintIndex(j))
                     ' Find the correct row
                     GridRow = 0
                     ' Linear search by constraint type; GridRow stays 0 when no row matches, and

@@ -285,7 +285,7 @@ Imports Northwoods.Go.Draw
                 Else
                     ' Only a note anchored to a junction, whose tag resolves back to this very
                     ' junction, is carried along; a note anchored elsewhere stays put.
-                    If Me.RENVEVIAAnchoredAnnotation.AFTAnnotation.AnchorObjTag > 0 And Me.RENVEVIAAnchoredAnnotation.AFTAnnotation.AnchorType = mdlEnum.AnchorType.Junction Then
+                    If Me.RENVEVIAAnchoredAnnotation.AFTAnnotation.AnchorObjTag > 0 And Me.RENVEVIAAnchoredAnnotation.AFTAnnotation.AnchorType = AnchorTypeEnums.AtJunction Then
                         If JctObj(JctIndexFromTag(Me.RENVEVIAAnchoredAnnotation.AFTAnnotation.AnchorObjTag)).GoJunction Is Me Then
                             If FORMWorkspace.DiagramWS.Selection.Contains(Me.RENVEVIAAnchoredAnnotation) Then
                                 'Do not move it; it's selected and has already been moved

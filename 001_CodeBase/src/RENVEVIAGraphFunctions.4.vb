@@ -336,7 +336,7 @@ Partial Module RENVEVIAGraphFunctions
 		Friend NumberOfPointsPerCurve As Integer
 		Friend ShowIndividualPumpCurves As Boolean
 		Friend ShowCompositeCurveCombinations As Boolean 'needed here to support optimization run
-		Friend PumpData() As GraphData_Form.JctInfo
+		Friend PumpData() As GraphDataForm.JctInfo
 		Friend PumpStationInfo As List(Of PumpStationClass)
 
 		''' <summary>
@@ -352,7 +352,7 @@ Partial Module RENVEVIAGraphFunctions
 		Friend SlurryShowWaterCurve As Boolean
 		Friend SlurryShowPumpCurve As Boolean
 
-		Friend Function GetPumpData(PumpTag As Integer) As GraphData_Form.JctInfo
+		Friend Function GetPumpData(PumpTag As Integer) As GraphDataForm.JctInfo
 			' Returns Nothing when no entry has this number; the first matching entry wins.
 			GetPumpData = Nothing
 			For Each jctdata In PumpData

@@ -192,7 +192,7 @@ Partial Module RENVEVIAGraphFunctions
 
         End Function
 
-        Friend Sub Plot(ByRef GraphForm As Graph_UC, Optional ByVal AnimationRedraw As Boolean = False, Optional ByVal MultiGraph As Boolean = False)
+        Friend Sub Plot(ByRef GraphForm As GraphForm, Optional ByVal AnimationRedraw As Boolean = False, Optional ByVal MultiGraph As Boolean = False)
 
             Try
 
@@ -365,7 +365,7 @@ Partial Module RENVEVIAGraphFunctions
                                 ' the chart's series index only on a full plot, where the chart is
                                 ' cleared and then filled from SeriesToPlot. Points whose first
                                 ' value is 0 are not recorded.
-                                If Series.Points(i).Values(0) <> 0 Then GraphForm.PFARecords.Add(New Graph_UC.SeriesAndPointIndex(SeriesToPlot.Count - 1, i, Series.Points(i).Values(0)))
+                                If Series.Points(i).Values(0) <> 0 Then GraphForm.PFARecords.Add(New GraphForm.SeriesAndPointIndex(SeriesToPlot.Count - 1, i, Series.Points(i).Values(0)))
                             Next
                         Next
                     End If
@@ -517,7 +517,7 @@ Partial Module RENVEVIAGraphFunctions
         ''' existing chart series. A negative step plots nothing. A step of 0 or more must be a key
         ''' of SeriesByTimestep.
         ''' </summary>
-        Friend Overloads Sub Plot(ByVal GraphForm As Graph_UC, ByVal TimeStep As Integer)
+        Friend Overloads Sub Plot(ByVal GraphForm As GraphForm, ByVal TimeStep As Integer)
 
             'Updates the graph with new data
             Dim AnimationRedraw As Boolean = (TimeStep <> 0)

@@ -23,11 +23,6 @@ Partial Class TransferPipeLayout_Form
         Friend Property ToNodes As New List(Of Cnode)
     End Class
 
-    Friend Enum EPA_UnitType
-        Imperial
-        Metric
-    End Enum
-
     Friend Enum FormUsageEnum
 
         FormUsageENumPCF

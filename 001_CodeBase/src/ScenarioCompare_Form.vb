@@ -363,7 +363,7 @@ Public Class ScenarioCompare_Form
   End Function
 
   Private Sub BTN_Help_Click(sender As Object, e As EventArgs) Handles BTN_Help.Click
-    RENVEVIAHelp(HelpEnum.Scenario_Comparison_Tool).OpenHelpFile()
+    AFTHelp(HelpEnum.Scenario_Comparison_Tool).OpenHelpFile()
   End Sub
 
   ''' <summary>

@@ -19,7 +19,6 @@ Partial Friend Class ScenarioManager
     Private mvarLastScenario As String
     Private mvarGeneration As Integer
     Friend NextKBaseFileID As Integer
-    Friend ProcessingUnarchive As Boolean
     Private mvarNumberOfSelectedScenarios As Integer
     Private mvarSelectedScenarios() As Integer
     Private mvarNumMSOutputScenarios As Integer
@@ -398,17 +397,7 @@ Partial Friend Class ScenarioManager
         End Get
     End Property
 
-    Friend Enum outscenNameEnum
-        Name = 1
-        Description = 2
-    End Enum
-
     Friend MSOutputNameFormat As outscenNameEnum
-
-    Friend Enum outscenDispCurrentEnum
-        Current = 0
-        Selected = 1
-    End Enum
 
     Friend MSOutputDispCurrent As outscenDispCurrentEnum
 

@@ -4,6 +4,37 @@ Partial Friend Class ScreenForm
     Inherits System.Windows.Forms.Form
     Implements iCommonJunctionForm, iSpecWinCurveData, iSpecWinOptimization
 
+    ' Screen types (JScreen.ScreenType): the standard types in the order Load_ScreenTypes lists
+    ' them, then the user defined screen.
+    Private Const screentypeStandardThinPlate As Integer = 0
+    Private Const screentypeThickRoundPlate As Integer = 1
+    Private Const screentypeResWireScreen As Integer = 2
+    Private Const screentypeResCrys As Integer = 3
+    Private Const screentypeUserDefined As Integer = 4
+
+    ' Loss models (JScreen.LossType), the Tag values of the OPT_Loss buttons; none checked gives
+    ' -1. The Arrow types are loss types of older files, shown as a constant K.
+    Private Enum lossModelTypeEnum
+        losstypeNone = -1
+        losstypeK_Const = 1
+        losstypeCrane = 3
+        losstypeArrow7 = 7
+        losstypeArrow8 = 8
+    End Enum
+
+    ' Base area types (GlobalMod.BaseAreaTypeEnum): the default, and the first type that takes a
+    ' user value.
+    Private Const baseareaNoneLocal As Integer = BaseAreaTypeEnum.baseareaUpstream
+    Private Const baseareaUserAbove As Integer = BaseAreaTypeEnum.baseareaUserArea
+
+    ' ParameterData.PreferredUnits entries of the flow parameters.
+    Private Const mmVOLUME_FLOW_RATE As Integer = VOLFLOWRATE_UNITS
+    Private Const mmMASS_FLOW_RATE As Integer = MASSFLOWRATE_UNITS
+    Private Const mmVELOCITY_GAGE_LENGTH As Integer = VELOCITY_UNITS
+
+    ' Version given to the design alerts saved here.
+    Private Const designAlertVersion2 As Integer = 2
+
     Private Sub Load_ScreenData()
         ' In EXE mode a failing statement is skipped and loading continues, so a field may
         ' stay at the blank value set below.

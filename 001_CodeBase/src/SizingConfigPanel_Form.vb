@@ -256,7 +256,7 @@ Partial Friend Class SizingConfigPanel_Form
         End Select
 
         'Launch The Help...
-        RENVEVIAHelp(CType(HelpEnumValue, HelpEnum)).OpenHelpFile()
+        AFTHelp(CType(HelpEnumValue, HelpEnum)).OpenHelpFile()
 
     End Sub
 

@@ -328,7 +328,7 @@ ERROR_HANDLER:
                     ' already have one column per set, with column n holding set n.
                     For iConstraintSet = 1 To .Cols - 1
                         ConstraintSetName = PipeConstraints.ConstraintSet(iConstraintSet).SetName
-                        AppCondition = PipeConstraints.ConstraintSet(iConstraintSet).Condition(ConstraintOptions.size)
+                        AppCondition = PipeConstraints.ConstraintSet(iConstraintSet).ConstraintIndex(ConstraintOptions.size)
 
                         ' A value of 0 means the requirement is not set. The header then shows "(
                         ' Undefined )" with no condition or units.
@@ -343,7 +343,7 @@ ERROR_HANDLER:
                             End If
 
                             ' Get condition string < = > for grid display
-                            Select Case PipeConstraints.Condition(AppCondition)
+                            Select Case PipeConstraints.ConstraintMinMax(AppCondition)
                                 Case -1
                                     CondStr = "> "
                                 Case 1
@@ -374,7 +374,7 @@ ERROR_HANDLER:
                     CommonControls.SetGridCellDataInteger(GRD_DesignReqApplication, 0, 0, 0)
                     For iConstraintSet = 1 To .Cols - 1
                         ConstraintSetName = PumpConstraints.ConstraintSet(iConstraintSet).SetName
-                        AppCondition = PumpConstraints.ConstraintSet(iConstraintSet).Condition(ConstraintOptions.size)
+                        AppCondition = PumpConstraints.ConstraintSet(iConstraintSet).ConstraintIndex(ConstraintOptions.size)
 
                         If PumpConstraints.ConstraintSet(iConstraintSet).ConstraintValue(ConstraintOptions.size) <> 0 Then
                             ValueStr = CommonStrings.ToSTR(PumpConstraints.ConstraintSet(iConstraintSet).ConstraintValue(ConstraintOptions.size))
@@ -385,7 +385,7 @@ ERROR_HANDLER:
                             End If
 
                             ' Get condition string < = > for grid display
-                            Select Case PumpConstraints.Condition(AppCondition)
+                            Select Case PumpConstraints.ConstraintMinMax(AppCondition)
                                 Case -1
                                     CondStr = "> "
                                 Case 1
@@ -414,7 +414,7 @@ ERROR_HANDLER:
                     CommonControls.SetGridCellDataInteger(GRD_DesignReqApplication, 0, 0, 0)
                     For iConstraintSet = 1 To .Cols - 1
                         ConstraintSetName = CVConstraints.ConstraintSet(iConstraintSet).SetName
-                        AppCondition = CVConstraints.ConstraintSet(iConstraintSet).Condition(ConstraintOptions.size)
+                        AppCondition = CVConstraints.ConstraintSet(iConstraintSet).ConstraintIndex(ConstraintOptions.size)
 
                         If CVConstraints.ConstraintSet(iConstraintSet).ConstraintValue(ConstraintOptions.size) <> 0 Then
                             ValueStr = CommonStrings.ToSTR(CVConstraints.ConstraintSet(iConstraintSet).ConstraintValue(ConstraintOptions.size))
@@ -425,7 +425,7 @@ ERROR_HANDLER:
                             End If
 
                             ' Get condition string < = > for grid display
-                            Select Case CVConstraints.Condition(AppCondition)
+                            Select Case CVConstraints.ConstraintMinMax(AppCondition)
                                 Case -1
                                     CondStr = "> "
                                 Case 1
@@ -456,7 +456,7 @@ ERROR_HANDLER:
                     ' column 3 shows set 2.
                     For iConstraintSet = 2 To .Cols - 1
                         ConstraintSetName = JctConstraints.ConstraintSet(iConstraintSet - 1).SetName
-                        AppCondition = JctConstraints.ConstraintSet(iConstraintSet - 1).Condition(ConstraintOptions.size)
+                        AppCondition = JctConstraints.ConstraintSet(iConstraintSet - 1).ConstraintIndex(ConstraintOptions.size)
 
                         If JctConstraints.ConstraintSet(iConstraintSet - 1).ConstraintValue(ConstraintOptions.size) <> 0 Then
                             ValueStr = CommonStrings.ToSTR(JctConstraints.ConstraintSet(iConstraintSet - 1).ConstraintValue(ConstraintOptions.size))
@@ -467,7 +467,7 @@ ERROR_HANDLER:
                             End If
 
                             ' Get condition string < = > for grid display
-                            Select Case JctConstraints.Condition(AppCondition)
+                            Select Case JctConstraints.ConstraintMinMax(AppCondition)
                                 Case -1
                                     CondStr = "> "
                                 Case 1

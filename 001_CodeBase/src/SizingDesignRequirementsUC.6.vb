@@ -56,7 +56,7 @@ Partial Public Class SizingDesignRequirementsUC
                                 ' is counted, so each pipe header that has pipes comes out
                                 ' unchecked.
                                 If KeepCurrentlySelected = True Then
-                                    TheConstraintName = PipeConstraints(SetColumn).SetName
+                                    TheConstraintName = PipeConstraints.ConstraintSet(SetColumn).SetName
                                     ConstraintActive = PipeObj(CurObjectID).FindConstraint(TheConstraintName, TheID)
                                     If ConstraintActive = True Then
                                         SectionCountChecked = SectionCountChecked + 1
@@ -67,7 +67,7 @@ Partial Public Class SizingDesignRequirementsUC
                             Case constraintTypeEnum.constraintPumps
                                 AddObject = True
                                 If KeepCurrentlySelected = True Then
-                                    TheConstraintName = PumpConstraints(SetColumn).SetName
+                                    TheConstraintName = PumpConstraints.ConstraintSet(SetColumn).SetName
                                     ConstraintActive = JctObj(CurObjectID).JPump.FindConstraint(TheConstraintName, TheID)
                                     If ConstraintActive = True Then
                                         SectionCountChecked = SectionCountChecked + 1
@@ -78,7 +78,7 @@ Partial Public Class SizingDesignRequirementsUC
                             Case constraintTypeEnum.constraintCVs
                                 AddObject = True
                                 If KeepCurrentlySelected = True Then
-                                    TheConstraintName = CVConstraints(SetColumn).SetName
+                                    TheConstraintName = CVConstraints.ConstraintSet(SetColumn).SetName
                                     ConstraintActive = JctObj(CurObjectID).JControlValve.FindConstraint(TheConstraintName, TheID)
                                     If ConstraintActive = True Then
                                         SectionCountChecked = SectionCountChecked + 1
@@ -95,7 +95,7 @@ Partial Public Class SizingDesignRequirementsUC
                                     AddObject = False
                                 End If
                                 If KeepCurrentlySelected = True Then
-                                    TheConstraintName = JctConstraints(SetColumn - 1).SetName
+                                    TheConstraintName = JctConstraints.ConstraintSet(SetColumn - 1).SetName
                                     ConstraintActive = JctObj(CurObjectID).SpecificJunctionType.FindConstraint(TheConstraintName, TheID)
 
                                     If ConstraintActive = True Then
@@ -459,7 +459,7 @@ Partial Public Class SizingDesignRequirementsUC
                 Case constraintTypeEnum.constraintPipes
                     With Me.GRD_DesignReqApplication
                         If RowObjectID > 0 Then
-                            ConstraintSetName = PipeConstraints(MouseCol).SetName
+                            ConstraintSetName = PipeConstraints.ConstraintSet(MouseCol).SetName
                             ' The cell's checked state at this point decides the action:
                             ' flexChecked adds the set to the pipe, and any other state removes
                             ' it.
@@ -501,7 +501,7 @@ Partial Public Class SizingDesignRequirementsUC
                                 RowObjectID = Me.GRD_DesignReqApplication.RowData(ir)
                                 If RowObjectID = 0 Then Exit For
 
-                                ConstraintSetName = PipeConstraints(MouseCol).SetName
+                                ConstraintSetName = PipeConstraints.ConstraintSet(MouseCol).SetName
                                 If .Cell(CellPropertySettings.flexcpChecked, ir, MouseCol) = CellCheckedSettings.flexChecked And Not SetAllChecked Then
                                     .Cell(CellPropertySettings.flexcpChecked, ir, MouseCol) = CellCheckedSettings.flexUnchecked
                                     TheID = PipeObj(RowObjectID).GetConstraintIndexForPipe(ConstraintSetName)
@@ -515,7 +515,7 @@ Partial Public Class SizingDesignRequirementsUC
                         End If
                     End With
                 Case constraintTypeEnum.constraintPumps
-                    ConstraintSetName = PumpConstraints(MouseCol).SetName
+                    ConstraintSetName = PumpConstraints.ConstraintSet(MouseCol).SetName
                     If GRD_DesignReqApplication.Cell(CellPropertySettings.flexcpChecked, MouseRow, MouseCol) = CellCheckedSettings.flexChecked Then
                         JctObj(RowObjectID).JPump.AddConstraint(ConstraintSetName)
                     Else
@@ -524,7 +524,7 @@ Partial Public Class SizingDesignRequirementsUC
                     End If
 
                 Case constraintTypeEnum.constraintCVs
-                    ConstraintSetName = CVConstraints(MouseCol).SetName
+                    ConstraintSetName = CVConstraints.ConstraintSet(MouseCol).SetName
                     If GRD_DesignReqApplication.Cell(CellPropertySettings.flexcpChecked, MouseRow, MouseCol) = CellCheckedSettings.flexChecked Then
                         JctObj(RowObjectID).JControlValve.AddConstraint(ConstraintSetName)
                     Else
@@ -534,7 +534,7 @@ Partial Public Class SizingDesignRequirementsUC
 
                 Case constraintTypeEnum.constraintJcts
                     ' Same one-column offset that ShowHideCheckboxes uses for junctions.
-                    ConstraintSetName = JctConstraints(MouseCol - 1).SetName
+                    ConstraintSetName = JctConstraints.ConstraintSet(MouseCol - 1).SetName
                     If GRD_DesignReqApplication.Cell(CellPropertySettings.flexcpChecked, MouseRow, MouseCol) = CellCheckedSettings.flexChecked Then
                         JctObj(RowObjectID).SpecificJunctionType.AddConstraint(ConstraintSetName)
                     Else

@@ -714,7 +714,7 @@ Partial Public Class SizingDesignRequirementsUC
                             If .ConstraintTypeLocation(IndexCounter) = _
                                 GetConstraintLocationValueFromText(GRD_DesignRequirements.TextMatrix(FilledRow, grdDRColEnum.grdDRParamLocation)) Then
 
-                                If .Item(IndexCounter) = GetConstraintMaxMinValueFromText(GRD_DesignRequirements.TextMatrix(FilledRow, grdDRColEnum.grdDRParamMaxMin)) Then
+                                If .ConstraintMinMax(IndexCounter) = GetConstraintMaxMinValueFromText(GRD_DesignRequirements.TextMatrix(FilledRow, grdDRColEnum.grdDRParamMaxMin)) Then
 
                                     NewParameterTypeIndex = IndexCounter
                                     Exit For
@@ -740,7 +740,7 @@ Partial Public Class SizingDesignRequirementsUC
                             If .ConstraintTypeLocation(IndexCounter) = _
                                 GetConstraintLocationValueFromText(CMB_DesignReqEditor.SelectedItem) Then
 
-                                If .Item(IndexCounter) = GetConstraintMaxMinValueFromText(GRD_DesignRequirements.TextMatrix(FilledRow, grdDRColEnum.grdDRParamMaxMin)) Then
+                                If .ConstraintMinMax(IndexCounter) = GetConstraintMaxMinValueFromText(GRD_DesignRequirements.TextMatrix(FilledRow, grdDRColEnum.grdDRParamMaxMin)) Then
 
                                     NewParameterTypeIndex = IndexCounter
                                     Exit For
@@ -766,7 +766,7 @@ Partial Public Class SizingDesignRequirementsUC
                             If .ConstraintTypeLocation(IndexCounter) = _
                                 GetConstraintLocationValueFromText(GRD_DesignRequirements.TextMatrix(FilledRow, grdDRColEnum.grdDRParamLocation)) Then
 
-                                If .Item(IndexCounter) = GetConstraintMaxMinValueFromText(CMB_DesignReqEditor.SelectedItem) Then
+                                If .ConstraintMinMax(IndexCounter) = GetConstraintMaxMinValueFromText(CMB_DesignReqEditor.SelectedItem) Then
 
                                     NewParameterTypeIndex = IndexCounter
                                     Exit For

@@ -3,6 +3,49 @@ Option Explicit On
 Partial Friend Class SolutionControlForm
 	Inherits System.Windows.Forms.Form
 	
+	' Codes of SolutionInfo.PressureType, FlowType, TemperatureEnthalpyType and ConcentrationType
+	' (0 absolute, 1 relative, 2 absolute or relative, 3 absolute and relative).
+	Private Enum ToleranceEnum
+		Absolute = 0
+		Relative = 1
+		Either = 2
+		Both = 3
+	End Enum
+	
+	' Codes of SolutionInfo.SolutionMethod (methods 2 to 7 are the ones the model file keeps).
+	Private Enum SolutionMethodEnum
+		Nonapplicable = 0
+		OldLumpedMethod = 1
+		MachMarch = 2
+		LengthMarch = 3
+		MachLengthLimits = 4
+		LengthMachLimits = 5
+		LumpedAdiabatic = 6
+		LumpedIsothermal = 7
+	End Enum
+	
+	' Codes of SolutionInfo.RelaxationType.
+	Private Enum RelaxationEnum
+		Relax_Auto = 0
+		Relax_Fixed = 1
+	End Enum
+	
+	' Codes of SolutionInfo.UseAutoRelaxWhenFixed (-1 on, 0 off).
+	Private Enum OptionalEnum
+		OptionalOnEnum = -1
+	End Enum
+	
+	' The normal form style of SetFormStyles.
+	Private Const _StandardFormEnum_NORMAL As Integer = 0
+	
+	''' <summary>
+	''' Refreshes the model data window, whose general list shows these settings.
+	''' </summary>
+	Private Sub FillGeneralList()
+		WorkspaceChangeFlag = True
+		FORMInput.RefreshForm()
+	End Sub
+	
 	Private Sub TXT_FlowRelaxation_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles TXT_FlowRelaxation.Leave
 
 		Dim With_1 As System.Windows.Forms.TextBox = TXT_FlowRelaxation

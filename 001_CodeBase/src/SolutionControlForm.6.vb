@@ -12,6 +12,17 @@ Partial Friend Class SolutionControlForm
     Inherits System.Windows.Forms.Form
 
 #Region "Adavanced Parameters Grid"
+    Private Enum grdAdvancedEnum
+        grdAdvHeader
+        grdAdvCheckResRelax
+        grdAdvResRelTol
+        grdAdvDisableMassBal
+        grdAdvDisableEnergyBal
+        grdAdvDisableEnthalpyMatch
+        grdAdvUseImprovedStagStatic
+        grdAdvMinPressure
+    End Enum
+
     Private Sub FillAdvancedGrid()
 
         '---------------------------------------------------------------------------------------

@@ -12,6 +12,16 @@ Partial Module SolveMod
     ''' <summary>Junction indexes in the order of their numbers (1-based), set by SortOutputByTag.</summary>
     Public JctOutputOrder(0) As Integer
 
+    ''' <summary>The pipe shown in output row Row (1-based), in the order SortOutputByTag set.</summary>
+    Public Function PipeIndexFromRow(ByVal Row As Integer) As Integer
+        Return PipeOutputOrder(Row)
+    End Function
+
+    ''' <summary>The junction shown in output row Row (1-based).</summary>
+    Public Function JctIndexFromRow(ByVal Row As Integer) As Integer
+        Return JctOutputOrder(Row)
+    End Function
+
     ''' <summary>
     ''' Sets the checklist flags that depend on the model itself (every pipe and junction
     ''' defined, system properties defined), from which the main window reports whether the model

@@ -117,6 +117,15 @@ Module SolveMod
 
     Public IsCurrentScenarioOutputDisplayed As Boolean = True
 
+    ' Messages of a batch run: ShowMessage and the information window queue them here instead of
+    ' showing a dialog that would halt the run.
+    Public BatchErrorArrayString As String
+    Public BatchErrorArray As New List(Of String)
+
+    Public Sub AddStringToBatchErrorArray(ByVal Line As String)
+        BatchErrorArray.Add(Line)
+    End Sub
+
     Public History(0) As HistoryInfo
     Public HistoryNumber As Integer
 

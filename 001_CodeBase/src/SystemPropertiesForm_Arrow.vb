@@ -109,6 +109,60 @@ Partial Friend Class SystemPropertiesForm_Arrow
 	''' </summary>
 	Private mvarFormUsageType As Integer
 	
+	' Values of mvarFormUsageType.
+	Private Const FormUsageSystemProperties As Integer = 0
+	Private Const FormUsageNewAnalysis As Integer = 1
+	
+	' Values of SystemData.DatabaseSource; they are the Tags of the OPT_Database_ options.
+	Private Enum DatabaseSourceEnum
+		AFTFluidDatabase = 1
+		ChempakDatabase = 2
+		SteamTables = 4
+	End Enum
+	Private Const DataBaseSourceGPSA As Integer = DatabaseSourceEnum.AFTFluidDatabase
+	Private Const DataBaseSourceChempak As Integer = DatabaseSourceEnum.ChempakDatabase
+	Private Const DataBaseSourceASME As Integer = DatabaseSourceEnum.SteamTables
+	
+	' Values of SystemData.ChempakPhase (0 liquid, otherwise vapour).
+	Private Enum ChempakNewName
+		GAS = 1
+	End Enum
+	
+	' The other system settings; each value is the Tag of its option button.
+	Private Const AccelerationSourceGravitational As Integer = 0
+	Private Const AccelerationSourceRotational As Integer = 1
+	Private Const SystemPropertiesHighAccuracy As Integer = 1
+	Private Const SystemPropertiesStandardAccuracy As Integer = 2
+	Private Const SystemFractionMass As Integer = 1
+	Private Const SystemFractionMole As Integer = 2
+	Private Const SpecificHeatRatioSourceDatabase As Integer = 0
+	Private Const SpecificHeatRatioSourceUser As Integer = 1
+	
+	' Lists LoadFluidsIntoList fills (its DBType) and the custom fluid types they show.
+	Private Const FluidPureUser As Integer = 0
+	Private Const FluidPureAFT As Integer = 1
+	Private Const FluidPureChempak As Integer = 2
+	Private Const FluidMixPureMixture As Integer = 3
+	Private Const FluidPureBayer As Integer = 4
+	
+	' Values of ChempakStatus (0 not available, 1 available).
+	Private Const chempakNONE As Integer = 0
+	Private Const AvailablePresent As Integer = 1
+	
+	' Demo options that limit Chempak to the demo fluids (DemoType 1 and 3).
+	Private Const DemoTypeNoSingleFluid As Integer = 1
+	Private Const DemoTypeNoSingleOrMixFluids As Integer = 3
+	Private Const DemoChempakOnly As Integer = 1
+	Private Const DemoChempakAndLDB As Integer = 3
+	
+	''' <summary>
+	''' Refreshes the model data window, whose general list shows the system properties.
+	''' </summary>
+	Private Sub FillGeneralList()
+		WorkspaceChangeFlag = True
+		FORMInput.RefreshForm()
+	End Sub
+	
 	Private TempMaxTemperature As Single
 	Private TempMinTemperature As Single
 	

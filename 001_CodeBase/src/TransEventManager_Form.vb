@@ -536,6 +536,6 @@ Friend Class TransEventManager_Form
     End Sub
 
     Private Sub BTN_Help_Click(sender As Object, e As EventArgs) Handles BTN_Help.Click
-        RENVEVIAHelp(HelpEnum.Multi_Condition_Events).OpenHelpFile()
+        AFTHelp(HelpEnum.Multi_Condition_Events).OpenHelpFile()
     End Sub
 End Class

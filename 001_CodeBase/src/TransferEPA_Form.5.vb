@@ -25,6 +25,7 @@ Partial Friend Class TransferEPA_Form
         Friend valve As EPA_Valve
         Friend emitter As EPA_Emitter
         Friend curve As EPA_Curve
+        Friend AssignedFlowDirectionReversed As Boolean
         Public Sub setCommonJ(ByVal NameIn As String, ByVal NumberIn As Integer, ByVal XIn As Double, ByVal YIn As Double, ByVal TypeIn As EPA_JunctionTypes)
             Name = NameIn
             Number = NumberIn
@@ -56,6 +57,12 @@ Partial Friend Class TransferEPA_Form
         End Sub
         Public Sub setCurve(ByVal curveIn As EPA_Curve)
             curve = curveIn
+        End Sub
+        ''' <summary>
+        ''' Notes that the pipe at this node was turned end for end to follow the assigned flow.
+        ''' </summary>
+        Public Sub setDirectionReversed(ByVal Reversed As Boolean)
+            AssignedFlowDirectionReversed = Reversed
         End Sub
 
     End Class
@@ -214,6 +221,7 @@ Partial Friend Class TransferEPA_Form
     End Class
     Friend Class EPA_Reservoir 'reservoir class for EPA translation file
         Friend Number As Integer
+        Friend Name As String = ""
         Friend Head As Double
         Friend HeadPattern As Integer
         Public Sub setReservoir(ByVal NumberIn As Integer, ByVal HeadIn As Double, ByVal HeadPatIn As Integer)
@@ -224,6 +232,7 @@ Partial Friend Class TransferEPA_Form
     End Class
     Friend Class EPA_Tank 'tank class for EPA translation file
         Friend Number As Integer
+        Friend Name As String = ""
         Friend BottomElevation As Double
         Friend InitWaterLvl As Double
         Friend MinWaterLvl As Double

@@ -19,7 +19,6 @@ Partial Friend Class TransferPipeLayout_Form
     ' Internal Variables
 
     ' Component Variables
-    Public Property FormUsage As FormUsageEnum   ' Usage of form
     Friend Property CNF As CaesarNeutralFile
     Friend Property EPA As EPANetFile
 

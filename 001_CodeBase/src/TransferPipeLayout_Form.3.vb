@@ -155,18 +155,18 @@ Partial Friend Class TransferPipeLayout_Form
                 ' An empty original type marks an object the file did not contain, and it is shown
                 ' as "Generated" plus its type.
                 If pcf.PCFOriginalType = "" Then
-                    grdPCFObjects.Cell(CellPropertySettings.flexcpText, ix, 2) = "Generated " & TranslatePCFObjectType(pcf.PCFObjectType, CType(-1, EPANetFile.EPA_JunctionTypes))
+                    grdPCFObjects.Cell(CellPropertySettings.flexcpText, ix, 2) = "Generated " & TranslatePCFObjectType(pcf.PCFObjectType, CType(-1, TransferEPA_Form.EPA_JunctionTypes))
                 Else
                     grdPCFObjects.Cell(CellPropertySettings.flexcpText, ix, 2) = pcf.PCFOriginalType
                 End If
 
                 If chk_ImportBendsAsPipes.Checked And pcf.PCFObjectType = PCFObjectTypeEnum.Bend Then
-                    grdPCFObjects.Cell(CellPropertySettings.flexcpText, ix, 3) = TranslatePCFObjectType(PCFObjectTypeEnum.None, CType(-1, EPANetFile.EPA_JunctionTypes))
+                    grdPCFObjects.Cell(CellPropertySettings.flexcpText, ix, 3) = TranslatePCFObjectType(PCFObjectTypeEnum.None, CType(-1, TransferEPA_Form.EPA_JunctionTypes))
                 Else
                     If FormUsage = FormUsageEnum.FormUsageENumEPA And pcf.EPAJct IsNot Nothing Then
                         grdPCFObjects.Cell(CellPropertySettings.flexcpText, ix, 3) = TranslatePCFObjectType(pcf.PCFObjectType, pcf.EPAJct.Type)
                     Else
-                        grdPCFObjects.Cell(CellPropertySettings.flexcpText, ix, 3) = TranslatePCFObjectType(pcf.PCFObjectType, CType(-1, EPANetFile.EPA_JunctionTypes))
+                        grdPCFObjects.Cell(CellPropertySettings.flexcpText, ix, 3) = TranslatePCFObjectType(pcf.PCFObjectType, CType(-1, TransferEPA_Form.EPA_JunctionTypes))
                     End If
                 End If
                 ' Pipes show their from-to node pair, other objects only their from node.

@@ -139,7 +139,7 @@ Partial Friend Class TransferPipeLayout_Form
         CheckSelections()
     End Sub
 
-    Friend Function TranslatePCFObjectType(ByVal OType As PCFObjectTypeEnum, Optional ByVal EPANetType As EPANetFile.EPA_JunctionTypes = -1) As String
+    Friend Function TranslatePCFObjectType(ByVal OType As PCFObjectTypeEnum, Optional ByVal EPANetType As TransferEPA_Form.EPA_JunctionTypes = -1) As String
         Dim S As String
         ' Elbow and Bend both show as "Bend" and Coupling as "None"; kinds not listed fall back to
         ' the enum name.
@@ -188,7 +188,7 @@ Partial Friend Class TransferPipeLayout_Form
                 S = ""
                 ' And binds tighter than Or, so this reads (app number 1 And XTS off) Or EPA type
                 ' Reservoir; an EPA reservoir always shows as "Reservoir".
-                If GetAppNumber(S) = 1 And XTSEnabled = False Or EPANetType = EPANetFile.EPA_JunctionTypes.Reservoir Then
+                If GetAppNumber(S) = 1 And XTSEnabled = False Or EPANetType = TransferEPA_Form.EPA_JunctionTypes.Reservoir Then
                     TranslatePCFObjectType = "Reservoir"
                 Else
                     TranslatePCFObjectType = "Tank"

@@ -397,9 +397,9 @@ Partial Friend Class TransferPipeLayout_Form
             Return EPA_UnitType.Metric
         End If
     End Function
-    Friend Function EPA_IsDeadEnd(number As Integer, import As EPANetFile.EPA_Info) As Boolean
+    Friend Function EPA_IsDeadEnd(number As Integer, import As TransferEPA_Form.EPA_Info) As Boolean
 
-        Dim i, n As Integer, pipe() As EPANetFile.EPA_Pipe
+        Dim i, n As Integer, pipe() As TransferEPA_Form.EPA_Pipe
         n = 0
         pipe = import.GetPipes
         ' The pipe arrays are used from index 1, so element 0 is never examined.
@@ -415,8 +415,8 @@ Partial Friend Class TransferPipeLayout_Form
             Return False
         End If
     End Function
-    Friend Function EPA_IsAssignedFlow(number As Integer, import As EPANetFile.EPA_Info)
-        Dim i, n As Integer, pipe() As EPANetFile.EPA_Pipe
+    Friend Function EPA_IsAssignedFlow(number As Integer, import As TransferEPA_Form.EPA_Info)
+        Dim i, n As Integer, pipe() As TransferEPA_Form.EPA_Pipe
         n = 0
         pipe = import.GetPipes
         For i = 1 To pipe.Length - 1
@@ -431,11 +431,11 @@ Partial Friend Class TransferPipeLayout_Form
             Return False
         End If
     End Function
-    Friend Sub EPA_CheckAssignedFlowPipeDirection(number As Integer, import As EPANetFile.EPA_Info)
+    Friend Sub EPA_CheckAssignedFlowPipeDirection(number As Integer, import As TransferEPA_Form.EPA_Info)
         Dim i, iPipe As Integer
-        Dim Pipe() As EPANetFile.EPA_Pipe
-        Dim Jcts() As EPANetFile.EPA_CommonJct, defined As Boolean
-        Dim EPAupStreamJct, EPAdownStreamJct As EPANetFile.EPA_CommonJct
+        Dim Pipe() As TransferEPA_Form.EPA_Pipe
+        Dim Jcts() As TransferEPA_Form.EPA_CommonJct, defined As Boolean
+        Dim EPAupStreamJct, EPAdownStreamJct As TransferEPA_Form.EPA_CommonJct
         Dim directionReversed As Boolean = False
 
         Pipe = import.GetPipes
@@ -488,7 +488,7 @@ Partial Friend Class TransferPipeLayout_Form
         End If
 
     End Sub
-    Friend Function GetCurveFromNumber(CurveIDToFind As String, curves() As EPANetFile.EPA_Curve) As EPANetFile.EPA_Curve
+    Friend Function GetCurveFromNumber(CurveIDToFind As String, curves() As TransferEPA_Form.EPA_Curve) As TransferEPA_Form.EPA_Curve
         Dim i As Integer
         ' The first curve with a matching ID is returned, and Nothing if none matches.
         For i = 1 To curves.Length - 1
@@ -498,19 +498,19 @@ Partial Friend Class TransferPipeLayout_Form
     End Function
 
 #Region "EPANET values and text for Origianl Type"
-    Private Function GetEPANETOriginalTypeString(EPAJct As EPANetFile.EPA_CommonJct) As String
+    Private Function GetEPANETOriginalTypeString(EPAJct As TransferEPA_Form.EPA_CommonJct) As String
         Select Case EPAJct.Type
-            Case EPANetFile.EPA_JunctionTypes.Jct
+            Case TransferEPA_Form.EPA_JunctionTypes.Jct
                 Return "Junction"
-            Case EPANetFile.EPA_JunctionTypes.Tank
+            Case TransferEPA_Form.EPA_JunctionTypes.Tank
                 Return "Tank"
-            Case EPANetFile.EPA_JunctionTypes.Reservoir
+            Case TransferEPA_Form.EPA_JunctionTypes.Reservoir
                 Return "Reservoir"
-            Case EPANetFile.EPA_JunctionTypes.Emitter
+            Case TransferEPA_Form.EPA_JunctionTypes.Emitter
                 Return "Emitter"
-            Case EPANetFile.EPA_JunctionTypes.Valve
+            Case TransferEPA_Form.EPA_JunctionTypes.Valve
                 Return "Valve"
-            Case EPANetFile.EPA_JunctionTypes.Pump
+            Case TransferEPA_Form.EPA_JunctionTypes.Pump
                 Return "Pump"
             ' Unrecognised junction types are labelled "Junction".
             Case Else

@@ -5,8 +5,6 @@ Partial Friend Class TransferPipeLayout_Form
 
 #Region "Read EPANET file methods"
 
-    Friend Property EPA As EPANetFile
-
     ''' <summary>
     ''' Reads the specified EPANet model and populates the grid
     ''' </summary>
@@ -20,7 +18,7 @@ Partial Friend Class TransferPipeLayout_Form
         PCFObjs.Clear()
         Dim List As New List(Of PCFObject)
         EPA = New EPANetFile(sFile)
-        Dim EpaCommonJcts() As EPANetFile.EPA_CommonJct = EPA.EPAInfo.GetCommonJcts
+        Dim EpaCommonJcts() As TransferEPA_Form.EPA_CommonJct = EPA.EPAInfo.GetCommonJcts
         ' Only the unit label depends on this. Elevations are copied as read, in feet for Imperial
         ' and meters otherwise.
         Dim EPAUnits As EPA_UnitType = EPA_GetUnitType(EPA.EPAInfo.options.Units)
@@ -52,7 +50,7 @@ Partial Friend Class TransferPipeLayout_Form
                 AssignedFlow = EPA_IsAssignedFlow(EpaCommonJcts(i).Number, EPA.EPAInfo)
                 PCF = New PCFObject(PCFObjectTypeEnum.None)
                 Select Case EpaCommonJcts(i).Type
-                    Case EPANetFile.EPA_JunctionTypes.Jct
+                    Case TransferEPA_Form.EPA_JunctionTypes.Jct
                         ' A dead end with positive base demand becomes a known-flow end. With zero
                         ' or negative demand it stays a dead end.
                         If DeadEnd Then
@@ -82,7 +80,7 @@ Partial Friend Class TransferPipeLayout_Form
                                 PCF.PCFObjectType = PCFObjectTypeEnum.Branch
                             End If
                         End If
-                    Case EPANetFile.EPA_JunctionTypes.Tank
+                    Case TransferEPA_Form.EPA_JunctionTypes.Tank
                         'modifications for XTS EPANET tank model
                         JctTyp = JunctionTypeEnum.TANK
                         PCF.PCFObjectType = PCFObjectTypeEnum.Tank
@@ -92,38 +90,38 @@ Partial Friend Class TransferPipeLayout_Form
                         If GetAppNumber(Application) = 1 And XTSEnabled = False Then
                             FiniteTanks += 1
                         End If
-                    Case EPANetFile.EPA_JunctionTypes.Reservoir
+                    Case TransferEPA_Form.EPA_JunctionTypes.Reservoir
                         JctTyp = JunctionTypeEnum.TANK
                         PCF.PCFObjectType = PCFObjectTypeEnum.Tank
-                    Case EPANetFile.EPA_JunctionTypes.Pump
+                    Case TransferEPA_Form.EPA_JunctionTypes.Pump
                         JctTyp = JunctionTypeEnum.PUMP
                         PCF.PCFObjectType = PCFObjectTypeEnum.Pump
-                    Case EPANetFile.EPA_JunctionTypes.Valve
+                    Case TransferEPA_Form.EPA_JunctionTypes.Valve
                         'order is important here
                         Select Case EpaCommonJcts(i).valve.ValveType
-                            Case EPANetFile.EPA_ValveTypes.FCV     'a control valve with a known flow rate
+                            Case TransferEPA_Form.EPA_ValveTypes.FCV     'a control valve with a known flow rate
                                 JctTyp = JunctionTypeEnum.CONTROL_VALVE
                                 PCF.PCFObjectType = PCFObjectTypeEnum.ControlValveFCV
-                            Case EPANetFile.EPA_ValveTypes.GPV    'the GPV is more like a valve and the setting = loss coefficient
+                            Case TransferEPA_Form.EPA_ValveTypes.GPV    'the GPV is more like a valve and the setting = loss coefficient
                                 JctTyp = JunctionTypeEnum.VALVE
                                 PCF.PCFObjectType = PCFObjectTypeEnum.Valve
-                            Case EPANetFile.EPA_ValveTypes.PBV    'a control valve with a specified pressure drop
+                            Case TransferEPA_Form.EPA_ValveTypes.PBV    'a control valve with a specified pressure drop
                                 JctTyp = JunctionTypeEnum.CONTROL_VALVE
                                 PCF.PCFObjectType = PCFObjectTypeEnum.ControlValve
-                            Case EPANetFile.EPA_ValveTypes.PRV     'a control valve with a specified downstream pressure
+                            Case TransferEPA_Form.EPA_ValveTypes.PRV     'a control valve with a specified downstream pressure
                                 JctTyp = JunctionTypeEnum.CONTROL_VALVE
                                 PCF.PCFObjectType = PCFObjectTypeEnum.ControlValvePRV
-                            Case EPANetFile.EPA_ValveTypes.PSV    'a control valve with a specified upstream pressure
+                            Case TransferEPA_Form.EPA_ValveTypes.PSV    'a control valve with a specified upstream pressure
                                 JctTyp = JunctionTypeEnum.CONTROL_VALVE
                                 PCF.PCFObjectType = PCFObjectTypeEnum.ControlValvePSV
-                            Case EPANetFile.EPA_ValveTypes.TCV     'more like a valve according to EPANET tutorial where Kind = Kind * VertexSetting^2
+                            Case TransferEPA_Form.EPA_ValveTypes.TCV     'more like a valve according to EPANET tutorial where Kind = Kind * VertexSetting^2
                                 JctTyp = JunctionTypeEnum.VALVE
                                 PCF.PCFObjectType = PCFObjectTypeEnum.Valve
-                            Case EPANetFile.EPA_ValveTypes.CV
+                            Case TransferEPA_Form.EPA_ValveTypes.CV
                                 JctTyp = JunctionTypeEnum.CHECK_VALVE
                                 PCF.PCFObjectType = PCFObjectTypeEnum.CheckValve
                         End Select
-                    Case EPANetFile.EPA_JunctionTypes.Emitter
+                    Case TransferEPA_Form.EPA_JunctionTypes.Emitter
                         JctTyp = JunctionTypeEnum.SPRAY
                         PCF.PCFObjectType = PCFObjectTypeEnum.Spray
                 End Select
@@ -134,7 +132,7 @@ Partial Friend Class TransferPipeLayout_Form
                 'set initial elevation here:...
                 With PCF
                     Select Case EpaCommonJcts(i).Type
-                        Case EPANetFile.EPA_JunctionTypes.Jct
+                        Case TransferEPA_Form.EPA_JunctionTypes.Jct
                             ' Reservoirs and tanks get no elevation here, and a junction named
                             ' exactly "Heat Exchanger" gets none either.
                             If EpaCommonJcts(i).Name <> "Heat Exchanger" Then
@@ -152,26 +150,26 @@ Partial Friend Class TransferPipeLayout_Form
                                     End Select
                                 End If
                             End If
-                        Case EPANetFile.EPA_JunctionTypes.Emitter
+                        Case TransferEPA_Form.EPA_JunctionTypes.Emitter
                             .PropElevationIn = EpaCommonJcts(i).jct.Elevation
                             If EPAUnits = EPA_UnitType.Imperial Then
                                 .PropElevationUnits = "feet"
                             Else
                                 .PropElevationUnits = "meters"
                             End If
-                        Case EPANetFile.EPA_JunctionTypes.Reservoir
+                        Case TransferEPA_Form.EPA_JunctionTypes.Reservoir
 
-                        Case EPANetFile.EPA_JunctionTypes.Tank
+                        Case TransferEPA_Form.EPA_JunctionTypes.Tank
                             'set tank init. elevation
                             ' need to figure out how currently handle tank initial elevation
-                        Case EPANetFile.EPA_JunctionTypes.Pump
+                        Case TransferEPA_Form.EPA_JunctionTypes.Pump
                             .PropElevationIn = EpaCommonJcts(i).pump.Elevation
                             If EPAUnits = EPA_UnitType.Imperial Then
                                 .PropElevationUnits = "feet"
                             Else
                                 .PropElevationUnits = "meters"
                             End If
-                        Case EPANetFile.EPA_JunctionTypes.Valve
+                        Case TransferEPA_Form.EPA_JunctionTypes.Valve
                             .PropElevationIn = EpaCommonJcts(i).valve.Elevation
                             If EPAUnits = EPA_UnitType.Imperial Then
                                 .PropElevationUnits = "feet"
@@ -207,12 +205,12 @@ Partial Friend Class TransferPipeLayout_Form
 
         ' then add the pipes
         Try
-            For Each pipe As EPANetFile.EPA_Pipe In EPA.EPAInfo.GetPipes
+            For Each pipe As TransferEPA_Form.EPA_Pipe In EPA.EPAInfo.GetPipes
                 If pipe Is Nothing Then Continue For
                 Dim PCFobj As New PCFObject(PCFObjectTypeEnum.Pipe)
                 PCFobj.PCFOriginalType = "Pipe"
                 ' need to redesign the file format to allow a pipe with vertices
-                If pipe.Status <> EPANetFile.EPA_PipeStatus.CV Then
+                If pipe.Status <> TransferEPA_Form.EPA_PipeStatus.CV Then
                     Dim UpstreamNum As Integer = pipe.UpstreamNumber
                     Dim DownstreamNum As Integer = pipe.DownstreamNumber
                     ' Upstream is tested first, so a pipe missing both ends is reported once, as

@@ -241,7 +241,7 @@ Partial Friend Class TransferPipeLayout_Form
 				Case FormUsageEnum.FormUsageENumEPA
 					' A CV pipe still gets created and drawn, but without the EPA number, name,
 					' length, diameter or roughness.
-					If pobj.EPAPipe.Status <> EPANetFile.EPA_PipeStatus.CV Then
+					If pobj.EPAPipe.Status <> TransferEPA_Form.EPA_PipeStatus.CV Then
 						Dim EPAUnitsType As EPA_UnitType = EPA_GetUnitType(EPA.EPAInfo.options.Units)
 						Dim TempString As String = ""
 						PipeObj(pipeindex).ScenarioName = ScenarioMgr.CurrentPathName

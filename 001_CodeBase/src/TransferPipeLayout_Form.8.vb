@@ -101,7 +101,7 @@ Partial Friend Class TransferPipeLayout_Form
                         End If
 
                         Select Case pObj.EPAJct.Type
-                            Case EPANetFile.EPA_JunctionTypes.Jct
+                            Case TransferEPA_Form.EPA_JunctionTypes.Jct
                                 ' A node named "Heat Exchanger" gets no demand here. It keeps only
                                 ' the elevation set above.
                                 If pObj.EPAJct.Name <> "Heat Exchanger" Then
@@ -167,7 +167,7 @@ Partial Friend Class TransferPipeLayout_Form
                                         End If
                                     End If
                                 End If
-                            Case EPANetFile.EPA_JunctionTypes.Pump
+                            Case TransferEPA_Form.EPA_JunctionTypes.Pump
                                 ' Element names are appended to the node name with a space, so
                                 ' "N1" and "P1" give "N1 P1".
                                 .Name += " " & pObj.EPAJct.pump.Name
@@ -177,7 +177,7 @@ Partial Friend Class TransferPipeLayout_Form
                                 ' The pump configuration and curve data are built only when the
                                 ' curve ID resolves. Otherwise only the name and elevation are
                                 ' set.
-                                Dim iPump As EPANetFile.EPA_Curve = GetCurveFromNumber(pObj.EPAJct.pump.CurveID, EPA.EPAInfo.GetCurves())
+                                Dim iPump As TransferEPA_Form.EPA_Curve = GetCurveFromNumber(pObj.EPAJct.pump.CurveID, EPA.EPAInfo.GetCurves())
                                 If iPump Is Nothing = False Then
                                     JctObj(MaxJctIndex).JPump.PumpCategory = 0
                                     JctObj(MaxJctIndex).JPump.PumpType = 0
@@ -223,7 +223,7 @@ Partial Friend Class TransferPipeLayout_Form
                                     ComponentData.RawDataManager.AddRawDataReference(RawDataFileRef, .Number, ComponentData.ScenarioMgr.CurrentNumber, 1)
                                     JctObj(MaxJctIndex).JPump.PumpConfig(JctObj(MaxJctIndex).JPump.CurrentConfig).RawDataFileName = RawDataFileRef
                                 End If
-                            Case EPANetFile.EPA_JunctionTypes.Reservoir
+                            Case TransferEPA_Form.EPA_JunctionTypes.Reservoir
                                 .Name += " " & pObj.EPAJct.reservoir.Name
                                 .JTank.TankType = 0
                                 .JTank.SurfacePressure = 1
@@ -238,7 +238,7 @@ Partial Friend Class TransferPipeLayout_Form
                                     .JTank.LiquidElevationUnits = "meters"
                                     .JTank.DepthUnits = "meters"
                                 End If
-                            Case EPANetFile.EPA_JunctionTypes.Tank
+                            Case TransferEPA_Form.EPA_JunctionTypes.Tank
                                 .Name += " " & pObj.EPAJct.tank.Name
                                 .JTank.TankType = 1
                                 .JTank.SurfacePressure = 1
@@ -272,7 +272,7 @@ Partial Friend Class TransferPipeLayout_Form
                                     End If
                                 Else
                                     .JTank.UseTankVolumeData = 1
-                                    Dim iTank As EPANetFile.EPA_Curve = GetCurveFromNumber(pObj.EPAJct.tank.CurveID, EPA.EPAInfo.GetCurves())
+                                    Dim iTank As TransferEPA_Form.EPA_Curve = GetCurveFromNumber(pObj.EPAJct.tank.CurveID, EPA.EPAInfo.GetCurves())
                                     If iTank Is Nothing = False Then
 
                                     End If
@@ -285,7 +285,7 @@ Partial Friend Class TransferPipeLayout_Form
                                 Else
                                     .JTank.TankHeightUnits = "meters"
                                 End If
-                            Case EPANetFile.EPA_JunctionTypes.Valve
+                            Case TransferEPA_Form.EPA_JunctionTypes.Valve
                                 .Name += " " & pObj.EPAJct.valve.Name
                                 .Elevation = CSng(pObj.EPAJct.valve.Elevation)
                                 If EPA_units = EPA_UnitType.Imperial Then .ElevationUnits = "feet" Else .ElevationUnits = "meters"
@@ -309,7 +309,7 @@ Partial Friend Class TransferPipeLayout_Form
                                         .JCheckValve.LossValueUser = pObj.EPAJct.valve.ValveSetting
                                     Case JunctionTypeEnum.RELIEF_VALVE
                                 End Select
-                            Case EPANetFile.EPA_JunctionTypes.Emitter
+                            Case TransferEPA_Form.EPA_JunctionTypes.Emitter
                                 .Elevation = CSng(pObj.EPAJct.jct.Elevation)
                                 If EPA_units = EPA_UnitType.Imperial Then
                                     .ElevationUnits = "feet"

@@ -512,11 +512,11 @@ SkipObject:
     Private Sub btn_Help_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btn_Help.Click
         Select Case FormUsage
             Case FormUsageEnum.FormUsageENumCNF
-                RENVEVIAHelp(HelpEnum.Caesar_Import).OpenHelpFile()
+                AFTHelp(HelpEnum.Caesar_Import).OpenHelpFile()
             Case FormUsageEnum.FormUsageENumPCF
-                RENVEVIAHelp(HelpEnum.PCF_Import).OpenHelpFile()
+                AFTHelp(HelpEnum.PCF_Import).OpenHelpFile()
             Case FormUsageEnum.FormUsageENumEPA
-                RENVEVIAHelp(HelpEnum.EPA_Import).OpenHelpFile()
+                AFTHelp(HelpEnum.EPA_Import).OpenHelpFile()
         End Select
     End Sub
 

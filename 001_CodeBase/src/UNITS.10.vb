@@ -62,6 +62,7 @@ Partial Friend Module UNITS
   Public Enum unitstatusEnum As Integer
     unitstatusUnavailable = 0
     unitstatusActive = 1
+    unitStatusInUse = 1 'shown in every edition
     unitstatusInactive = 2
   End Enum
 

@@ -337,7 +337,7 @@ End Sub
 		
         Select Case Me.SummaryGridIndex
             Case OutputForm.summarygridEnum.summarygridPump
-                mvarParamPointer = COMPDATA.PumpSumOutputParams.Item(OutputParameter)
+                mvarParamPointer = COMPDATA.PumpSumOutputParams(OutputParameter)
                 strUnits = COMPDATA.OutputData.DisplayOrderPumpSum(Me.DisplayOrderIndex).OutputDisplayUnits
                 COMPDATA.OutputData.DisplayOrderPumpSum(Me.DisplayOrderIndex).OutputDisplayUnits = sNewUnits
                 i = COMPDATA.OutputData.DisplayOrderPumpSum(Me.DisplayOrderIndex).ParamID
@@ -346,7 +346,7 @@ End Sub
                 NumberOfUsedVars = 1
                 nSummaryType = 0
             Case OutputForm.summarygridEnum.summarygridValve
-                mvarParamPointer = COMPDATA.ValveSumOutputParams.Item(OutputParameter)
+                mvarParamPointer = COMPDATA.ValveSumOutputParams(OutputParameter)
                 strUnits = COMPDATA.OutputData.DisplayOrderValveSum(Me.DisplayOrderIndex).OutputDisplayUnits
                 COMPDATA.OutputData.DisplayOrderValveSum(Me.DisplayOrderIndex).OutputDisplayUnits = sNewUnits
                 i = COMPDATA.OutputData.DisplayOrderValveSum(Me.DisplayOrderIndex).ParamID
@@ -355,7 +355,7 @@ End Sub
                 NumberOfUsedVars = 1
                 nSummaryType = 0
             Case OutputForm.summarygridEnum.summarygridHex
-                mvarParamPointer = COMPDATA.HexSumOutputParams.Item(OutputParameter)
+                mvarParamPointer = COMPDATA.HexSumOutputParams(OutputParameter)
                 strUnits = COMPDATA.OutputData.DisplayOrderHexSum(Me.DisplayOrderIndex).OutputDisplayUnits
                 COMPDATA.OutputData.DisplayOrderHexSum(Me.DisplayOrderIndex).OutputDisplayUnits = sNewUnits
                 i = COMPDATA.OutputData.DisplayOrderHexSum(Me.DisplayOrderIndex).ParamID
@@ -364,7 +364,7 @@ End Sub
                 NumberOfUsedVars = 1
                 nSummaryType = 0
             Case OutputForm.summarygridEnum.summarygridTank
-                mvarParamPointer = COMPDATA.TankSumOutputParams.Item(OutputParameter)
+                mvarParamPointer = COMPDATA.TankSumOutputParams(OutputParameter)
                 strUnits = COMPDATA.OutputData.DisplayOrderTankSum(Me.DisplayOrderIndex).OutputDisplayUnits
                 COMPDATA.OutputData.DisplayOrderTankSum(Me.DisplayOrderIndex).OutputDisplayUnits = sNewUnits
                 i = COMPDATA.OutputData.DisplayOrderTankSum(Me.DisplayOrderIndex).ParamID
@@ -373,7 +373,7 @@ End Sub
                 NumberOfUsedVars = 1
                 nSummaryType = 0
             Case OutputForm.summarygridEnum.summarygridPumpTrans
-                mvarParamPointer = COMPDATA.PumpTransSumOutputParams.Item(OutputParameter)
+                mvarParamPointer = COMPDATA.PumpTransSumOutputParams(OutputParameter)
                 strUnits = COMPDATA.OutputData.DisplayOrderPumpTrans(Me.DisplayOrderIndex).OutputDisplayUnits
                 COMPDATA.OutputData.DisplayOrderPumpTrans(Me.DisplayOrderIndex).OutputDisplayUnits = sNewUnits
                 i = COMPDATA.OutputData.DisplayOrderPumpTrans(Me.DisplayOrderIndex).ParamID
@@ -385,7 +385,7 @@ End Sub
                 ' Frequency must be non-zero here, and it is also the step of the loop below.
                 nSummaryType = COMPDATA.TransientControl.TotalTimeSteps \ COMPDATA.TransientControl.Frequency + 1
             Case OutputForm.summarygridEnum.summarygridValveTrans
-                mvarParamPointer = COMPDATA.ValveTransSumOutputParams.Item(OutputParameter)
+                mvarParamPointer = COMPDATA.ValveTransSumOutputParams(OutputParameter)
                 strUnits = COMPDATA.OutputData.DisplayOrderValveTrans(Me.DisplayOrderIndex).OutputDisplayUnits
                 COMPDATA.OutputData.DisplayOrderValveTrans(Me.DisplayOrderIndex).OutputDisplayUnits = sNewUnits
                 i = COMPDATA.OutputData.DisplayOrderValveTrans(Me.DisplayOrderIndex).ParamID
@@ -394,7 +394,7 @@ End Sub
                 NumberOfUsedVars = COMPDATA.TransientControl.Frequency
                 nSummaryType = COMPDATA.TransientControl.TotalTimeSteps \ COMPDATA.TransientControl.Frequency + 1
             Case OutputForm.summarygridEnum.summarygridHexTrans
-                mvarParamPointer = COMPDATA.HexTransSumOutputParams.Item(OutputParameter)
+                mvarParamPointer = COMPDATA.HexTransSumOutputParams(OutputParameter)
                 strUnits = COMPDATA.OutputData.DisplayOrderHexTrans(Me.DisplayOrderIndex).OutputDisplayUnits
                 COMPDATA.OutputData.DisplayOrderHexTrans(Me.DisplayOrderIndex).OutputDisplayUnits = sNewUnits
                 i = COMPDATA.OutputData.DisplayOrderHexTrans(Me.DisplayOrderIndex).ParamID
@@ -403,7 +403,7 @@ End Sub
                 NumberOfUsedVars = COMPDATA.TransientControl.Frequency
                 nSummaryType = COMPDATA.TransientControl.TotalTimeSteps \ COMPDATA.TransientControl.Frequency + 1
             Case OutputForm.summarygridEnum.summarygridTankTrans
-                mvarParamPointer = COMPDATA.TankTransSumOutputParams.Item(OutputParameter)
+                mvarParamPointer = COMPDATA.TankTransSumOutputParams(OutputParameter)
                 strUnits = COMPDATA.OutputData.DisplayOrderTankTrans(Me.DisplayOrderIndex).OutputDisplayUnits
                 COMPDATA.OutputData.DisplayOrderTankTrans(Me.DisplayOrderIndex).OutputDisplayUnits = sNewUnits
                 i = COMPDATA.OutputData.DisplayOrderTankTrans(Me.DisplayOrderIndex).ParamID
@@ -523,95 +523,95 @@ End Sub
 		Select Case mvarObjType
             Case OutputForm.outputgridEnum.OutputPipeGrid
                 sDunit = COMPDATA.OutputData.DisplayOrderPipe(Me.DisplayOrderIndex).OutputDisplayUnits
-                mvarParamPointer = COMPDATA.PipeOutputParams.Item(OutputParameter)
+                mvarParamPointer = COMPDATA.PipeOutputParams(OutputParameter)
                 LBL_Grid.Text = mvarParamPointer.HeaderText(sDunit)
                 LBL_Description.Text = mvarParamPointer.Description
                 ' A UnitType of -1 means the parameter has no unit list. The list stays empty, and
                 ' only the label and description are filled.
                 If mvarParamPointer.UnitType <> -1 Then
-                    Call UNITS.LoadUnitsInList(Me.LST_Units, mvarParamPointer.UnitType)
+                    Call LoadUnitsInControl(Me.LST_Units, mvarParamPointer.UnitType)
                     bOK = Change_ListBox_ListIndex(Me.LST_Units, sDunit, False, False, False)
                 End If
             Case OutputForm.outputgridEnum.OutputPipeTransGrid
                 sDunit = COMPDATA.OutputData.DisplayOrderPipeTrans(Me.DisplayOrderIndex).OutputDisplayUnits
-                mvarParamPointer = COMPDATA.PipeTransOutputParams.Item(OutputParameter)
+                mvarParamPointer = COMPDATA.PipeTransOutputParams(OutputParameter)
                 LBL_Grid.Text = mvarParamPointer.HeaderText(sDunit)
                 LBL_Description.Text = mvarParamPointer.Description
                 If mvarParamPointer.UnitType <> -1 Then
-                    Call UNITS.LoadUnitsInList(Me.LST_Units, mvarParamPointer.UnitType)
+                    Call LoadUnitsInControl(Me.LST_Units, mvarParamPointer.UnitType)
                     bOK = Change_ListBox_ListIndex(Me.LST_Units, sDunit, False, False, False)
                 End If
             Case OutputForm.outputgridEnum.OutputJuncGrid
                 sDunit = COMPDATA.OutputData.DisplayOrderJct(Me.DisplayOrderIndex).OutputDisplayUnits
-                mvarParamPointer = COMPDATA.JctOutputParams.Item(OutputParameter)
+                mvarParamPointer = COMPDATA.JctOutputParams(OutputParameter)
                 LBL_Grid.Text = mvarParamPointer.HeaderText(sDunit)
                 LBL_Description.Text = mvarParamPointer.Description
                 If mvarParamPointer.UnitType <> -1 Then
-                    Call UNITS.LoadUnitsInList(Me.LST_Units, mvarParamPointer.UnitType)
+                    Call LoadUnitsInControl(Me.LST_Units, mvarParamPointer.UnitType)
                     bOK = Change_ListBox_ListIndex(Me.LST_Units, sDunit, False, False, False)
                 End If
             Case OutputForm.outputgridEnum.OutputJunctransGrid
                 sDunit = COMPDATA.OutputData.DisplayOrderJctTrans(Me.DisplayOrderIndex).OutputDisplayUnits
-                mvarParamPointer = COMPDATA.JctTransOutputParams.Item(OutputParameter)
+                mvarParamPointer = COMPDATA.JctTransOutputParams(OutputParameter)
                 LBL_Grid.Text = mvarParamPointer.HeaderText(sDunit)
                 LBL_Description.Text = mvarParamPointer.Description
                 If mvarParamPointer.UnitType <> -1 Then
-                    Call UNITS.LoadUnitsInList(Me.LST_Units, mvarParamPointer.UnitType)
+                    Call LoadUnitsInControl(Me.LST_Units, mvarParamPointer.UnitType)
                     bOK = Change_ListBox_ListIndex(Me.LST_Units, sDunit, False, False, False)
                 End If
             Case OutputForm.outputgridEnum.OutputPipeInternalGrid
                 sDunit = COMPDATA.OutputData.DisplayOrderPipeInternal(Me.DisplayOrderIndex).OutputDisplayUnits
-                mvarParamPointer = COMPDATA.PipeInternalParams.Item(OutputParameter)
+                mvarParamPointer = COMPDATA.PipeInternalParams(OutputParameter)
                 LBL_Grid.Text = mvarParamPointer.HeaderText(sDunit)
                 LBL_Description.Text = mvarParamPointer.Description
                 If mvarParamPointer.UnitType <> -1 Then
-                    Call UNITS.LoadUnitsInList(Me.LST_Units, mvarParamPointer.UnitType)
+                    Call LoadUnitsInControl(Me.LST_Units, mvarParamPointer.UnitType)
                     bOK = Change_ListBox_ListIndex(Me.LST_Units, sDunit, False, False, False)
                 End If
             Case OutputForm.outputgridEnum.OutputPipeOptGrid
                 sDunit = COMPDATA.OutputData.DisplayOrderPipeOpt(Me.DisplayOrderIndex).OutputDisplayUnits
-                mvarParamPointer = COMPDATA.PipeOptOutputParams.Item(OutputParameter)
+                mvarParamPointer = COMPDATA.PipeOptOutputParams(OutputParameter)
                 LBL_Grid.Text = mvarParamPointer.HeaderText(sDunit)
                 LBL_Description.Text = mvarParamPointer.Description
                 If mvarParamPointer.UnitType <> -1 Then
-                    Call UNITS.LoadUnitsInList(Me.LST_Units, mvarParamPointer.UnitType)
+                    Call LoadUnitsInControl(Me.LST_Units, mvarParamPointer.UnitType)
                     bOK = Change_ListBox_ListIndex(Me.LST_Units, sDunit, False, False, False)
                 End If
             Case OutputForm.outputgridEnum.OutputPipeHeatTransferGrid
                 sDunit = COMPDATA.OutputData.DisplayOrderPipeHT(Me.DisplayOrderIndex).OutputDisplayUnits
 
-                mvarParamPointer = COMPDATA.PipeHTOutputParams.Item(OutputParameter)
+                mvarParamPointer = COMPDATA.PipeHTOutputParams(OutputParameter)
                 LBL_Grid.Text = mvarParamPointer.HeaderText(sDunit)
                 LBL_Description.Text = mvarParamPointer.Description
                 If mvarParamPointer.UnitType <> -1 Then
-                    Call UNITS.LoadUnitsInList(Me.LST_Units, mvarParamPointer.UnitType)
+                    Call LoadUnitsInControl(Me.LST_Units, mvarParamPointer.UnitType)
                     bOK = Change_ListBox_ListIndex(Me.LST_Units, sDunit, False, False, False)
                 End If
             Case OutputForm.outputgridEnum.OutputSumGrid
                 Select Case Me.SummaryGridIndex
                     Case OutputForm.summarygridEnum.summarygridPump
-                        mvarParamPointer = COMPDATA.PumpSumOutputParams.Item(OutputParameter)
+                        mvarParamPointer = COMPDATA.PumpSumOutputParams(OutputParameter)
                         sDunit = COMPDATA.OutputData.DisplayOrderPumpSum(Me.DisplayOrderIndex).OutputDisplayUnits
                     Case OutputForm.summarygridEnum.summarygridValve
-                        mvarParamPointer = COMPDATA.ValveSumOutputParams.Item(OutputParameter)
+                        mvarParamPointer = COMPDATA.ValveSumOutputParams(OutputParameter)
                         sDunit = COMPDATA.OutputData.DisplayOrderValveSum(Me.DisplayOrderIndex).OutputDisplayUnits
                     Case OutputForm.summarygridEnum.summarygridHex
-                        mvarParamPointer = COMPDATA.HexSumOutputParams.Item(OutputParameter)
+                        mvarParamPointer = COMPDATA.HexSumOutputParams(OutputParameter)
                         sDunit = COMPDATA.OutputData.DisplayOrderHexSum(Me.DisplayOrderIndex).OutputDisplayUnits
                     Case OutputForm.summarygridEnum.summarygridTank
-                        mvarParamPointer = COMPDATA.TankSumOutputParams.Item(OutputParameter)
+                        mvarParamPointer = COMPDATA.TankSumOutputParams(OutputParameter)
                         sDunit = COMPDATA.OutputData.DisplayOrderTankSum(Me.DisplayOrderIndex).OutputDisplayUnits
                     Case OutputForm.summarygridEnum.summarygridPumpTrans
-                        mvarParamPointer = COMPDATA.PumpTransSumOutputParams.Item(OutputParameter)
+                        mvarParamPointer = COMPDATA.PumpTransSumOutputParams(OutputParameter)
                         sDunit = COMPDATA.OutputData.DisplayOrderPumpTrans(Me.DisplayOrderIndex).OutputDisplayUnits
                     Case OutputForm.summarygridEnum.summarygridValveTrans
-                        mvarParamPointer = COMPDATA.ValveTransSumOutputParams.Item(OutputParameter)
+                        mvarParamPointer = COMPDATA.ValveTransSumOutputParams(OutputParameter)
                         sDunit = COMPDATA.OutputData.DisplayOrderValveTrans(Me.DisplayOrderIndex).OutputDisplayUnits
                     Case OutputForm.summarygridEnum.summarygridHexTrans
-                        mvarParamPointer = COMPDATA.HexTransSumOutputParams.Item(OutputParameter)
+                        mvarParamPointer = COMPDATA.HexTransSumOutputParams(OutputParameter)
                         sDunit = COMPDATA.OutputData.DisplayOrderHexTrans(Me.DisplayOrderIndex).OutputDisplayUnits
                     Case OutputForm.summarygridEnum.summarygridTankTrans
-                        mvarParamPointer = COMPDATA.TankTransSumOutputParams.Item(OutputParameter)
+                        mvarParamPointer = COMPDATA.TankTransSumOutputParams(OutputParameter)
                         sDunit = COMPDATA.OutputData.DisplayOrderTankTrans(Me.DisplayOrderIndex).OutputDisplayUnits
                     ' An unrecognised summary grid leaves the labels and list empty.
                     Case Else
@@ -620,25 +620,25 @@ End Sub
                 LBL_Grid.Text = mvarParamPointer.HeaderText(sDunit)
                 LBL_Description.Text = mvarParamPointer.Description
                 If mvarParamPointer.UnitType <> -1 Then
-                    Call UNITS.LoadUnitsInList(Me.LST_Units, mvarParamPointer.UnitType)
+                    Call LoadUnitsInControl(Me.LST_Units, mvarParamPointer.UnitType)
                     bOK = Change_ListBox_ListIndex(Me.LST_Units, sDunit, False, False, False)
                 End If
             Case OutputForm.outputgridEnum.OutputSlurryGrid
                 sDunit = COMPDATA.OutputData.DisplayOrderSlurry(Me.DisplayOrderIndex).OutputDisplayUnits
-                mvarParamPointer = COMPDATA.SlurryOutputParams.Item(OutputParameter)
+                mvarParamPointer = COMPDATA.SlurryOutputParams(OutputParameter)
                 LBL_Grid.Text = mvarParamPointer.HeaderText(sDunit)
                 LBL_Description.Text = mvarParamPointer.Description
                 If mvarParamPointer.UnitType <> -1 Then
-                    Call UNITS.LoadUnitsInList(Me.LST_Units, mvarParamPointer.UnitType)
+                    Call LoadUnitsInControl(Me.LST_Units, mvarParamPointer.UnitType)
                     bOK = Change_ListBox_ListIndex(Me.LST_Units, sDunit, False, False, False)
                 End If
             Case OutputForm.outputgridEnum.OutputSlurryTransGrid
                 sDunit = COMPDATA.OutputData.DisplayOrderSlurryTrans(Me.DisplayOrderIndex).OutputDisplayUnits
-                mvarParamPointer = COMPDATA.SlurryTransOutputParams.Item(OutputParameter)
+                mvarParamPointer = COMPDATA.SlurryTransOutputParams(OutputParameter)
                 LBL_Grid.Text = mvarParamPointer.HeaderText(sDunit)
                 LBL_Description.Text = mvarParamPointer.Description
                 If mvarParamPointer.UnitType <> -1 Then
-                    Call UNITS.LoadUnitsInList(Me.LST_Units, mvarParamPointer.UnitType)
+                    Call LoadUnitsInControl(Me.LST_Units, mvarParamPointer.UnitType)
                     bOK = Change_ListBox_ListIndex(Me.LST_Units, sDunit, False, False, False)
                 End If
         End Select
@@ -896,7 +896,7 @@ End Sub
 		COMPDATA.OutputData.DisplayOrderPipeInternal(Me.DisplayOrderIndex).OutputDisplayUnits = sNewUnits
 		' One factor for units that scale linearly; pressure and temperature rows below use their
 		' own routines instead.
-		xFactor = GetConversionFactor(COMPDATA.PipeInternalParams.Item(Me.OutputParameter).UnitType, strUnits, sNewUnits)
+		xFactor = GetConversionFactor(COMPDATA.PipeInternalParams(Me.OutputParameter).UnitType, strUnits, sNewUnits)
 		
 		Dim OutPrameter As Single
 
@@ -937,7 +937,7 @@ End Sub
                                     'When unit change to or from standard or normal, change Chempak fluid density
                                     Dim ChempakCount As Integer = 1
                                     Call AFTSetConcentrations(GetNumberOfPureChempakFluids(), ChempakCount, COMPDATA.objtypesEnum.objtypePipe, COMPDATA.SolutionData.ConcentrationBalance)
-                                    xFactor = GetConversionFactor(COMPDATA.PipeInternalParams.Item(Me.OutputParameter).UnitType, strUnits, sNewUnits)
+                                    xFactor = GetConversionFactor(COMPDATA.PipeInternalParams(Me.OutputParameter).UnitType, strUnits, sNewUnits)
                                 End If
                                 OutputsToGet(nRowData) = xFactor * CSingle(StripThousandSep(sItemString), False, False)
                             Case Else
@@ -959,18 +959,18 @@ End Sub
             ' Col is not set here, so the grid's current Col must already be the changed column.
             ' The header and the auto-sizing below both act on it.
             If COMPDATA.OutputData.WrapHeaders = 0 Then
-                .Text = COMPDATA.PipeInternalParams.Item(Me.OutputParameter).HeaderText(sNewUnits)
+                .Text = COMPDATA.PipeInternalParams(Me.OutputParameter).HeaderText(sNewUnits)
             Else
                 .Text = ""
                 .AutoSizeCol(.Col) 'Autosize Col so we can test to see what the width would be 
                 Dim nWidth1 As Integer = .ColumnCollection.Item(.Col).Width
-                .Text = COMPDATA.PipeInternalParams.Item(Me.OutputParameter).HeaderNoUnits
+                .Text = COMPDATA.PipeInternalParams(Me.OutputParameter).HeaderNoUnits
                 .AutoSizeCol(.Col)
                 Dim nWidth2 As Integer = .ColumnCollection.Item(.Col).Width
                 If nWidth2 > nWidth1 Then
-                    .Text = COMPDATA.PipeInternalParams.Item(Me.OutputParameter).HeaderText3Lines(sNewUnits)
+                    .Text = COMPDATA.PipeInternalParams(Me.OutputParameter).HeaderText3Lines(sNewUnits)
                 Else
-                    .Text = COMPDATA.PipeInternalParams.Item(Me.OutputParameter)(sNewUnits)
+                    .Text = COMPDATA.PipeInternalParams(Me.OutputParameter)(sNewUnits)
                 End If
             End If
 
@@ -1013,7 +1013,7 @@ End Sub
         With FORMOutput.GRD_PipeOptOutput
             Dim NumberOfPipes As Integer = .Rows - 1
             ReDim OutputsToGet(NumberOfPipes)
-            xFactor = GetConversionFactor(COMPDATA.PipeOptOutputParams.Item(Me.OutputParameter).UnitType, strUnits, sNewUnits)
+            xFactor = GetConversionFactor(COMPDATA.PipeOptOutputParams(Me.OutputParameter).UnitType, strUnits, sNewUnits)
 
             For nRowData = 1 To NumberOfPipes
                 .Row = nRowData
@@ -1054,19 +1054,19 @@ End Sub
 
             .Row = 0
             If COMPDATA.OutputData.WrapHeaders = 0 Then
-                .Text = COMPDATA.PipeOptOutputParams.Item(Me.OutputParameter).HeaderText(sNewUnits)
+                .Text = COMPDATA.PipeOptOutputParams(Me.OutputParameter).HeaderText(sNewUnits)
             Else
                 .Text = ""
                 ' AutoSizeCols sizes every column, but only the current Col's width is compared.
                 .AutoSizeCols() 'Autosize Col so we can test to see what the width would be 
                 Dim nWidth1 As Integer = FORMOutput.GRD_PipeOptOutput.ColumnCollection.Item(.Col).Width
-                .Text = COMPDATA.PipeOptOutputParams.Item(Me.OutputParameter).HeaderNoUnits
+                .Text = COMPDATA.PipeOptOutputParams(Me.OutputParameter).HeaderNoUnits
                 .AutoSizeCols()
                 Dim nWidth2 As Integer = FORMOutput.GRD_PipeOptOutput.ColumnCollection.Item(.Col).Width
                 If nWidth2 > nWidth1 Then
-                    .Text = COMPDATA.PipeOptOutputParams.Item(Me.OutputParameter).HeaderText3Lines(sNewUnits)
+                    .Text = COMPDATA.PipeOptOutputParams(Me.OutputParameter).HeaderText3Lines(sNewUnits)
                 Else
-                    .Text = COMPDATA.PipeOptOutputParams.Item(Me.OutputParameter)(sNewUnits)
+                    .Text = COMPDATA.PipeOptOutputParams(Me.OutputParameter)(sNewUnits)
                 End If
             End If
             .AutoSizeCols()
@@ -1104,7 +1104,7 @@ End Sub
         With FORMOutput.GRD_PipeHeatTransfer
             Dim NumberOfPipes As Integer = .Rows - 1
             ReDim OutputsToGet(NumberOfPipes)
-            xFactor = GetConversionFactor(COMPDATA.PipeHTOutputParams.Item(Me.OutputParameter).UnitType, strUnits, sNewUnits)
+            xFactor = GetConversionFactor(COMPDATA.PipeHTOutputParams(Me.OutputParameter).UnitType, strUnits, sNewUnits)
 
             For nRowData = 1 To NumberOfPipes
                 .Row = nRowData
@@ -1119,7 +1119,7 @@ End Sub
                     Case LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "See Losses", "", "", "", "")
                         OutputsToGet(nRowData) = GetSpecialOutputFlags(2, False)
                     Case Else
-                        Select Case COMPDATA.PipeHTOutputParams.Item(Me.OutputParameter).UnitType
+                        Select Case COMPDATA.PipeHTOutputParams(Me.OutputParameter).UnitType
                             Case UnitTypeEnum.unittypePressure, UnitTypeEnum.unittypeVaporPressure, UnitTypeEnum.unittypeHeadPress
                                 InParameter = CSingle(.Text, False, False)
                                 OutputsToGet(nRowData) = ConvertPressure(InParameter, strUnits, sNewUnits, -1)
@@ -1146,18 +1146,18 @@ End Sub
 
             .Row = 0
             If COMPDATA.OutputData.WrapHeaders = 0 Then
-                .Text = COMPDATA.PipeHTOutputParams.Item(Me.OutputParameter).HeaderText(sNewUnits)
+                .Text = COMPDATA.PipeHTOutputParams(Me.OutputParameter).HeaderText(sNewUnits)
             Else
                 .Text = ""
                 .AutoSizeCols() 'Autosize Col so we can test to see what the width would be 
                 Dim nWidth1 As Integer = FORMOutput.GRD_PipeHeatTransfer.ColumnCollection.Item(.Col).Width
-                .Text = COMPDATA.PipeHTOutputParams.Item(Me.OutputParameter).HeaderNoUnits
+                .Text = COMPDATA.PipeHTOutputParams(Me.OutputParameter).HeaderNoUnits
                 .AutoSizeCols()
                 Dim nWidth2 As Integer = FORMOutput.GRD_PipeHeatTransfer.ColumnCollection.Item(.Col).Width
                 If nWidth2 > nWidth1 Then
-                    .Text = COMPDATA.PipeHTOutputParams.Item(Me.OutputParameter).HeaderText3Lines(sNewUnits)
+                    .Text = COMPDATA.PipeHTOutputParams(Me.OutputParameter).HeaderText3Lines(sNewUnits)
                 Else
-                    .Text = COMPDATA.PipeHTOutputParams.Item(Me.OutputParameter)(sNewUnits)
+                    .Text = COMPDATA.PipeHTOutputParams(Me.OutputParameter)(sNewUnits)
                 End If
             End If
             .AutoSizeCols()
@@ -1241,30 +1241,30 @@ End Sub
 		
         Select Case mvarObjType
             Case OutputForm.outputgridEnum.OutputPipeGrid
-                mvarParamPointer = COMPDATA.PipeOutputParams.Item(OutputParameter)
+                mvarParamPointer = COMPDATA.PipeOutputParams(OutputParameter)
             Case OutputForm.outputgridEnum.OutputJuncGrid
-                mvarParamPointer = COMPDATA.JctOutputParams.Item(OutputParameter)
+                mvarParamPointer = COMPDATA.JctOutputParams(OutputParameter)
             Case OutputForm.outputgridEnum.OutputPipeOptGrid
-                mvarParamPointer = COMPDATA.PipeOptOutputParams.Item(OutputParameter)
+                mvarParamPointer = COMPDATA.PipeOptOutputParams(OutputParameter)
             Case OutputForm.outputgridEnum.OutputPipeHeatTransferGrid
-                mvarParamPointer = COMPDATA.PipeHTOutputParams.Item(OutputParameter)
+                mvarParamPointer = COMPDATA.PipeHTOutputParams(OutputParameter)
             Case OutputForm.outputgridEnum.OutputSumGrid
                 Select Case Me.SummaryGridIndex
                     Case OutputForm.summarygridEnum.summarygridPump
-                        mvarParamPointer = COMPDATA.PumpSumOutputParams.Item(OutputParameter)
+                        mvarParamPointer = COMPDATA.PumpSumOutputParams(OutputParameter)
                     Case OutputForm.summarygridEnum.summarygridValve
-                        mvarParamPointer = COMPDATA.ValveSumOutputParams.Item(OutputParameter)
+                        mvarParamPointer = COMPDATA.ValveSumOutputParams(OutputParameter)
                     Case OutputForm.summarygridEnum.summarygridHex
-                        mvarParamPointer = COMPDATA.HexSumOutputParams.Item(OutputParameter)
+                        mvarParamPointer = COMPDATA.HexSumOutputParams(OutputParameter)
                     Case OutputForm.summarygridEnum.summarygridTank
-                        mvarParamPointer = COMPDATA.TankSumOutputParams.Item(OutputParameter)
+                        mvarParamPointer = COMPDATA.TankSumOutputParams(OutputParameter)
                     Case Else
                         Exit Sub
                 End Select
             Case OutputForm.outputgridEnum.OutputSlurryGrid
-                mvarParamPointer = COMPDATA.SlurryOutputParams.Item(OutputParameter)
+                mvarParamPointer = COMPDATA.SlurryOutputParams(OutputParameter)
             Case OutputForm.outputgridEnum.OutputSlurryTransGrid
-                mvarParamPointer = COMPDATA.SlurryTransOutputParams.Item(OutputParameter)
+                mvarParamPointer = COMPDATA.SlurryTransOutputParams(OutputParameter)
         End Select
         If mvarParamPointer.UnitType <> -1 Then
             strUnits = COMPDATA.ParameterData.PreferredUnits(mvarParamPointer.UnitType)
@@ -1281,3 +1281,15 @@ End Sub
 	End Sub
 	
 End Class
+
+' Unit families (GlobalMod's *_UNITS numbers) by the kind of value they hold, as the output
+' parameters' UnitType and the preferred-unit slots use them.
+Friend Enum UnitTypeEnum
+    unitsLength = LENGTH_UNITS
+    unittypePressure = PRESSURE_UNITS
+    unittypeVolFlow = VOLFLOWRATE_UNITS
+    unittypeHeadPress = PRESSURE_DIFF_UNITS
+    unittypeVaporPressure = PRESSURE_ABS_UNITS
+    unittypeTemp = TEMPERATURE_UNITS
+    unitsSpecialNoDim = RESISTANCE_UNITS
+End Enum

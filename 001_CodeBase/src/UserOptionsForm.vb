@@ -32,7 +32,7 @@ Public Class UserOptionsForm
     Private UCWkspOther As OptionsWkspOther
     Private UCParamPipeJct As OptionsParamPipeJct
     Private UCParamTypes As OptionsParamTypes
-    Private UCFileLocation As OptionsFileLocations
+    Private UCFileLocation As OptionsFileLocations_UC
     Private UCFileBackup As OptionsFileBackup
     Private UCWaterhammer As OptionsWaterhammer
 
@@ -872,7 +872,7 @@ Public Class UserOptionsForm
             Case "FilesLocationKey" 'files options selected
 
                 If (UCFileLocation Is Nothing) Then
-                    UCFileLocation = New OptionsFileLocations
+                    UCFileLocation = New OptionsFileLocations_UC
                 End If
                 UCFileLocation.Dock = DockStyle.Fill
                 Me.PNL_UserOptionControlFrame.Controls.Add(UCFileLocation)
@@ -1234,3 +1234,9 @@ Public Class UserOptionsForm
     End Function
 
 End Class
+
+' The status of a unit family or unit type (UNITS.UnitFamily().FamilyStatus, GetUnitStatus):
+' 1 is shown in every edition.
+Friend Enum ItemStatusEnum
+    ItemAlwaysAvailable = 1
+End Enum

@@ -6,6 +6,55 @@ Imports C1.Win.C1FlexGrid.Classic
 Partial Friend Class ValveForm
 	Inherits System.Windows.Forms.Form
 	Implements iCommonJunctionForm, iSpecWinCurveData, iCommonJunctionTransientform, iSpecWinOptimization
+	
+	' Loss models of FRM_LossModel, the Tag values of the OPT_Loss buttons: Cv, K factor (with
+	' the Darby 3-K constants), Kv and equivalent length.
+	Private Const CVLOSSES As Integer = 0
+	Private Const KLOSSES As Integer = 1
+	Private Const KVLOSSES As Integer = 7
+	
+	Private Enum specwinSecondaryLossModelEnum
+		specwinSecondaryLossModelCv = CVLOSSES
+		specwinSecondaryLossModelDarby = KLOSSES
+		specwinSecondaryLossModelKv = KVLOSSES
+		specwinSecondaryLossModelEquivLength = 10
+	End Enum
+	
+	' Valve data sources of FRM_ValveSource, the Tag values of the OPT_ValveSource buttons.
+	Private Enum specwinValveSourceEnum
+		specwinValveSourceTable = 0
+		specwinValveSourceUser = 1
+		specwinValveSourceDarby3K = 2
+		specwinValveSourceEquivLength = 3
+	End Enum
+	
+	' ParameterData.PreferredUnits entries used by the grids.
+	Private Enum LocParameterEnum
+		ParameterTime = TIME_UNITS
+	End Enum
+	
+	Private Enum FlowUnitsEnum
+		FLOW_UNITS_TYPE_VELOCITY = VELOCITY_UNITS
+		FLOW_UNITS_TYPE_VOLFLOW = VOLFLOWRATE_UNITS
+		FLOW_UNITS_TYPE_MASSFLOW = MASSFLOWRATE_UNITS
+	End Enum
+	
+	' ParameterData.ElevationSpecified: ask with the last elevation as default. Raw data
+	' overwrite modes of TempRawDataOverwrite: a new file overwrites the set, the old file's
+	' data is overwritten or its reference removed.
+	Private Enum DialogDefaults
+		newFileRawDataSetOverwrite = 1
+		asksWithDefaultValue = 2
+		oldFileRawDataOverwriteOrRemoveReference = 4
+	End Enum
+	
+	' Cost levels of OptimizeFlag (GlobalMod.optlevelEnum) for the FRM_Sizing options: no cost,
+	' cost report only, cost included.
+	Private Enum OptimizationEnum
+		No_OptimizationFlag = optlevelEnum.optlevelNone
+		Optimize_Area_Flag = optlevelEnum.optlevelCostReportOnly
+		Optimize_Both_Flag = optlevelEnum.optlevelCostInObjective
+	End Enum
 
 	Private Sub LoadTransientGridHeaders()
 

@@ -5,6 +5,11 @@ Partial Friend Class VenturiForm
 	Inherits System.Windows.Forms.Form
 	Implements iCommonJunctionForm, iSpecWinCurveData, iSpecWinOptimization
 	
+	' Magnitude checks of CheckParameterMagnitude (GlobalMod.magnitudeValueTypeEnum).
+	Private Const CheckNumberLimit As Integer = magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo
+	Private Const CheckNumberMiscellaneousPositive As Integer = magnitudeValueTypeEnum.magnitudeGreaterThan
+	Private Const CheckNumberNoLimit As Integer = magnitudeValueTypeEnum.magnitudeNoMaximum
+	
 	'-- Has All of the RENVEVIA ListBoxes been initialized?
 	
 	'-- Used by User-Defined data

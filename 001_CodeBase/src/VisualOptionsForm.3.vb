@@ -18,14 +18,14 @@ Partial Friend Class VisualOptionsForm
 		
 		If EXE_Mode Then On Error Resume Next
 		Dim DBFlag As Integer, iStatus As Integer
-		OUTPUT.GetDBDefault(SectionID.sVisual, DBFlag, iStatus)
+		OUTPUT.GetDBDefault(CDatabaseObject.dbFieldTypes.dbFieldVisualPref, DBFlag, iStatus)
 		With CHK_DB
         If .Enabled Then
 				If .CheckState = System.Windows.Forms.CheckState.Checked Then
 					If DBFlag = 2 Or ResetDBFlag = -1 Then BTN_RecallOptions_Click(BTN_RecallOptions, New System.EventArgs())
-                    DatabaseObj(CInteger(.Tag, False)).DBField(SectionID.sVisual) = DBFlagEnum.DBYes
+                    DatabaseObj(CInteger(.Tag, False)).DBField(CDatabaseObject.dbFieldTypes.dbFieldVisualPref) = DBFlagEnum.DBYes
 				Else
-                    DatabaseObj(CInteger(.Tag, False)).DBField(SectionID.sVisual) = DBFlagEnum.DBNo
+                    DatabaseObj(CInteger(.Tag, False)).DBField(CDatabaseObject.dbFieldTypes.dbFieldVisualPref) = DBFlagEnum.DBNo
 				End If
 			End If
 		End With
@@ -92,14 +92,14 @@ Partial Friend Class VisualOptionsForm
 		
 		If EXE_Mode Then On Error Resume Next
         Dim DBFlag As Integer, iStatus As Integer
-        OUTPUT.GetDBDefault(SectionID.sVisual, DBFlag, iStatus)
+        OUTPUT.GetDBDefault(CDatabaseObject.dbFieldTypes.dbFieldVisualPref, DBFlag, iStatus)
         With CHK_DB
             If .Enabled Then
                 If .CheckState = System.Windows.Forms.CheckState.Checked Then
                     If DBFlag = 2 Or ResetDBFlag = -1 Then BTN_RecallOptions_Click(BTN_RecallOptions, New System.EventArgs())
-                    DatabaseObj(CInteger(.Tag, False)).DBField(SectionID.sVisual) = DBFlagEnum.DBYes
+                    DatabaseObj(CInteger(.Tag, False)).DBField(CDatabaseObject.dbFieldTypes.dbFieldVisualPref) = DBFlagEnum.DBYes
                 Else
-                    DatabaseObj(CInteger(.Tag, False)).DBField(SectionID.sVisual) = DBFlagEnum.DBNo
+                    DatabaseObj(CInteger(.Tag, False)).DBField(CDatabaseObject.dbFieldTypes.dbFieldVisualPref) = DBFlagEnum.DBNo
                 End If
             End If
         End With
@@ -115,11 +115,11 @@ Partial Friend Class VisualOptionsForm
                     ' Only steady output with the upstream filter treats the list value as an
                     ' index into DisplayOrderPipe. Otherwise the value is stored as the parameter
                     ' ID with units "None".
-                    If InOutType = GRAPHICS.VRModeEnum.ModeSteadyOutput And .VRParamFilter(InOutType) = GRAPHICS.VRParamFilterEnum.VRParamFilterUpstream Then
+                    If InOutType = GRAPHICS.VRModeEnum.ModeSteadyOutput And .VRParamFilter(InOutType) = OutputFilter_Control Then
                         I = LST_PipeResults.AFTList(J).Value
                         .PipeParameters(InOutType, Count) = COMPDATA.OutputData.DisplayOrderPipe(I).ParamID
                         .PipeUnits(InOutType, Count) = COMPDATA.OutputData.DisplayOrderPipe(I).OutputDisplayUnits
-                    ElseIf InOutType = GRAPHICS.VRModeEnum.ModePreProcess And .VRParamFilter(InOutType) = GRAPHICS.VRParamFilterEnum.VRParamFilterUpstream Then
+                    ElseIf InOutType = GRAPHICS.VRModeEnum.ModePreProcess And .VRParamFilter(InOutType) = OutputFilter_Control Then
                         I = LST_PipeResults.AFTList(J).Value
                         ' A negative list value keeps its sign: -3 stores the negated ParamID of
                         ' DisplayOrderPipeTrans(3) with that entry's units. Zero also takes the
@@ -143,7 +143,7 @@ Partial Friend Class VisualOptionsForm
             For J = 0 To LST_JctResults.AFTList.Count - 1
                 If LST_JctResults.GetItemChecked(J) Then
                     Count = Count + 1
-                    If InOutType = GRAPHICS.VRModeEnum.ModeSteadyOutput And .VRParamFilter(InOutType) = GRAPHICS.VRParamFilterEnum.VRParamFilterUpstream Then
+                    If InOutType = GRAPHICS.VRModeEnum.ModeSteadyOutput And .VRParamFilter(InOutType) = OutputFilter_Control Then
                         I = LST_JctResults.AFTList(J).Value
                         .JctParameters(InOutType, Count) = COMPDATA.OutputData.DisplayOrderJct(I).ParamID
                         .JctUnits(InOutType, Count) = COMPDATA.OutputData.DisplayOrderJct(I).OutputDisplayUnits
@@ -248,9 +248,9 @@ Partial Friend Class VisualOptionsForm
 		' Only steady output and input modes fill PipeResults. Other modes scan the freshly sized
 		' array, which holds zeros.
 		If InOutType = GRAPHICS.VRModeEnum.ModeSteadyOutput Then
-			GetPipeOutputVars(PipeResults, LocalParam, LocalUnits, GRAPHICS.VRParamFilterEnum.VRParamFilterUpstream, False, True, MaxArrayIndex, False, 5)
+			GetPipeOutputVars(PipeResults, LocalParam, LocalUnits, OutputFilter_Control, False, True, MaxArrayIndex, False, 5)
 		ElseIf InOutType = GRAPHICS.VRModeEnum.ModeInput Then 
-			GetPipeOutputVars(PipeResults, LocalParam, LocalUnits, GRAPHICS.VRParamFilterEnum.VRParamFilterUpstream, True, True, MaxArrayIndex, False, 5)
+			GetPipeOutputVars(PipeResults, LocalParam, LocalUnits, OutputFilter_Control, True, True, MaxArrayIndex, False, 5)
 		End If
 
 		Find_MaxMin_AbsoluteValues_In_Array(PipeResults, MaxPipeIndex, MaxForDigits, MinForDigits)
@@ -576,7 +576,7 @@ Partial Friend Class VisualOptionsForm
             ' SaveVisualPref.
             FileOpen(FileNum, FORMMDI.CMDialogSave.FileName, OpenMode.Output)
             PrintLine(FileNum, AFTAppNameVer & " Visual Preferences")
-            PrintLine(FileNum, DatabaseObj(ObjectList.Component).GetDBSectionHeader(SectionID.sVisual, False))
+            PrintLine(FileNum, DatabaseObj(ObjectList.Component).GetDBSectionHeader(CDatabaseObject.dbFieldTypes.dbFieldVisualPref, False))
             Call SaveVisualPref(FileNum)
             FileClose(FileNum)
             GRAPHICS.VisualOutput.CopyMeFrom(SaveVisOpt)

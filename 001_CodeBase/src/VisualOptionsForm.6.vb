@@ -76,11 +76,11 @@ Partial Friend Class VisualOptionsForm
 					If ResultsType = 2 Or ResetDBFlag = -1 Then
 						BTN_RecallOptions_Click(BTN_RecallOptions, New System.EventArgs())
 					End If
-					' The VISREP_COL field records the choice: 1 means use the database options, 2
+					' The visual preference field (dbFieldVisualPref) records the choice: 1 means use the database options, 2
 					' means they were overridden here.
-					COMPDATA.DatabaseObj(CInteger(.Tag)).DBField(VISREP_COL) = 1
+					COMPDATA.DatabaseObj(CInteger(.Tag)).DBField(CDatabaseObject.dbFieldTypes.dbFieldVisualPref) = 1
 				Else 
-					COMPDATA.DatabaseObj(CInteger(.Tag)).DBField(VISREP_COL) = 2
+					COMPDATA.DatabaseObj(CInteger(.Tag)).DBField(CDatabaseObject.dbFieldTypes.dbFieldVisualPref) = 2
 				End If
 			End If
 		End With
@@ -246,7 +246,7 @@ Partial Friend Class VisualOptionsForm
 		End If 
 		
 		'Get the version of the file being opened
-		InReadLine = COMPDATA.DatabaseObj(1).GetDBSectionHeader(VISREP_COL)
+		InReadLine = COMPDATA.DatabaseObj(1).GetDBSectionHeader(CDatabaseObject.dbFieldTypes.dbFieldVisualPref)
 		Call LoadHeadingData(FileNum, InReadLine, InHeading)
 		
 		If InHeading = 0 Then

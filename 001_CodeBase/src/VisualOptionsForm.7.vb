@@ -31,6 +31,20 @@ Partial Friend Class VisualOptionsForm
 		textoptLinkedPipes
 	End Enum
 
+	' Which part of the visual report data the "same as parent" menu copies from the parent
+	' scenario. optDefault (0) is no part: the pipe and junction lists load without a reset.
+	Friend Enum textOption
+		optDefault = 0
+		optPipeParams = 1
+		optJctParams = 2
+		optGeneralDisplay = 3
+		optPipeDisplayParams = 4
+		optJctDisplayParams = 5
+		optColorMap = 6
+		optLabelLocations = 7
+		optAllData = 8
+	End Enum
+
 #End Region
 
 
@@ -215,7 +229,7 @@ Partial Friend Class VisualOptionsForm
 			TransferInOutTypeParameters()
 			TransferColorMap()
 		End If
-		InOutType = InputOutput_In
+		InOutType = GRAPHICS.VRModeEnum.ModeInput
 		Dim SavedLoadFlag As Boolean
 		SavedLoadFlag = LoadFlag 'LoadFlag is set to True from the VisualOptions routine to avoid saving changes during loading
 		' Setting the filter options below raises their CheckedChanged handlers at once; with
@@ -261,7 +275,7 @@ Partial Friend Class VisualOptionsForm
 			TransferInOutTypeParameters()
 			TransferColorMap()
 		End If
-		InOutType = InputOutput_Out
+		InOutType = GRAPHICS.VRModeEnum.ModeSteadyOutput
 		Dim SavedLoadFlag As Boolean
 		SavedLoadFlag = LoadFlag 'LoadFlag is set to True from the VisualOptions routine to avoid saving changes during loading
 		LoadFlag = True 'we have to set it to true here in-order to avoid saving changes during converting from one list to the other
@@ -302,7 +316,7 @@ Partial Friend Class VisualOptionsForm
 			TransferInOutTypeParameters()
 			TransferColorMap()
 		End If
-		InOutType = InputOutput_transOut
+		InOutType = GRAPHICS.VRModeEnum.ModeTransientOutput
 		Dim SavedLoadFlag As Boolean
 		SavedLoadFlag = LoadFlag 'LoadFlag is set to True from the VisualOptions routine to avoid saving changes during loading
 		LoadFlag = True 'we have to set it to true here in-order to avoid saving changes during converting from one list to the other

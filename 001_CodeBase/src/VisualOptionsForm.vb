@@ -38,6 +38,74 @@ Imports System.Drawing.Drawing2D
     Dim ActiveMap As Integer
     Dim InOutType As Integer
 
+    ' The parameter filters of the visual report (VisualPrefInfo.VRParamFilter), as the Tag of
+    ' the filter options: the parameters the output control lists, or all available ones.
+    Private Const OutputFilter_Control As Integer = 0
+    Private Const OutputFilter_AllAvailable As Integer = 1
+
+    ' The keys (item values) of the text options list, as LoadVisualControlOptions checks them.
+    Private Const VRTitle As Integer = 0
+    Private Const VRFilename As Integer = 1
+    Private Const VRUnits As Integer = 3
+    Private Const VRScenario As Integer = 4
+    Private Const VRGrid As Integer = 5
+    Private Const VRBackgroundPicture As Integer = 6
+    Private Const VRClosedValves As Integer = 7
+    Private Const VRClosedPipes As Integer = 8
+    Private Const VRTime As Integer = 9
+    Private Const VRShowLinkedPipes As Integer = 10
+
+    ' The visual preference field of a database: its options are used (1) or overridden here (2).
+    Private Enum DBFlagEnum
+        DBYes = 1
+        DBNo = 2
+    End Enum
+
+    ' VB flag values, as VisualPrefInfo keeps them (VRColorMapAbs -1 compares magnitudes).
+    Private Enum BoolEnum
+        [FALSE] = 0
+        [TRUE] = -1
+    End Enum
+
+    ' The highest IDs of the pipe and junction output parameter lists (OUTPUT fills them from 1).
+    Private ReadOnly Property LastPipeOutputParam() As Integer
+        Get
+            Return UBound(PipeOutputParams)
+        End Get
+    End Property
+
+    Private ReadOnly Property LastJctOutputParam() As Integer
+        Get
+            Return UBound(JctOutputParams)
+        End Get
+    End Property
+
+    ''' <summary>Puts the items of LocalList in alphabetical order of their names; values and check marks go with them.</summary>
+    Private Sub SortListBox(ByVal LocalList As AFTCheckedListBox)
+        Dim Checked As New List(Of AFTListItem)
+        Dim SortedItems As New List(Of AFTListItem)
+        Dim i As Integer
+        For i = 0 To LocalList.AFTList.Count - 1
+            SortedItems.Add(LocalList.AFTList(i))
+            If LocalList.GetItemChecked(i) Then Checked.Add(LocalList.AFTList(i))
+        Next i
+        SortedItems.Sort(Function(a As AFTListItem, b As AFTListItem) String.Compare(a.Name, b.Name, StringComparison.CurrentCultureIgnoreCase))
+        ' BindStart gives the list a new, empty item list.
+        LocalList.BindStart()
+        For Each Item As AFTListItem In SortedItems
+            LocalList.AFTList.Add(Item)
+        Next
+        LocalList.BindEnd()
+        For i = 0 To LocalList.AFTList.Count - 1
+            LocalList.SetItemChecked(i, Checked.Contains(LocalList.AFTList(i)))
+        Next i
+    End Sub
+
+    ' The FontArray slots: data (comment) font, title font and legend font.
+    Private Const VRCommentFont As Integer = 1
+    Private Const VRTitleFont As Integer = 2
+    Private Const VRLegendFont As Integer = 3
+
     Dim NumMaps As Integer
     ''' <summary>
     ''' These arrays are Nothing until ReDim gives them a size. Reading Length or an element before

@@ -7,6 +7,31 @@ Imports System.ComponentModel
 Imports Northwoods.Go
 
 Partial Module WORKMOD
+
+	' The junction type codes ShowJctSpecForm picks the specification form by; each is the
+	' junction's JctType (GlobalMod.JunctionTypeEnum).
+	Friend Enum JunctionCodesEnum
+		jctcodeBranch = JunctionTypeEnum.BRANCH
+		jctcodeTank = JunctionTypeEnum.TANK
+		jctcodeFlowjct = JunctionTypeEnum.FLOW_KNOWN
+		jctcodePressureJct = JunctionTypeEnum.PRESSURE_KNOWN
+		jctcodeAreachg = JunctionTypeEnum.AREA_CHANGE
+		jctcodeElbow = JunctionTypeEnum.ELBOW
+		jctcodeTeewye = JunctionTypeEnum.TEE_AND_WYE
+		jctcodeValve = JunctionTypeEnum.VALVE
+		jctcodeCValve = JunctionTypeEnum.CONTROL_VALVE
+		jctcodecheckvalve = JunctionTypeEnum.CHECK_VALVE
+		jctcodeDeadend = JunctionTypeEnum.DEAD_END
+		jctcodeoriface = JunctionTypeEnum.ORIFICE
+		jctcodeVenturi = JunctionTypeEnum.VENTURI
+		jctcodeScreen = JunctionTypeEnum.SCREEN_LOSS
+		jctcodeHex = JunctionTypeEnum.HEAT_EXCH
+		jctcodeSpray = JunctionTypeEnum.SPRAY
+		jctcodePump = JunctionTypeEnum.PUMP
+		jctcodeGeneralComponent = JunctionTypeEnum.GENCOMP
+		jctcodeReliefValve = JunctionTypeEnum.RELIEF_VALVE
+		jctcodeSeparator = JunctionTypeEnum.SEPARATOR_JCT
+	End Enum
 	
 	'========================================================================================
 	' Procedure : ShowJctSpecForm

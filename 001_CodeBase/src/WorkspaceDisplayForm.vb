@@ -4,6 +4,17 @@ Imports VB = Microsoft.VisualBasic
 Partial Friend Class WorkspaceDisplayForm
     Inherits System.Windows.Forms.Form
 
+    ' The ShowOnWorkspace values of pipes and junctions: 0 hides the object, 5 shows it (pipes as
+    ' a line, junctions as their icon). The yellow and red junction markers have values of their
+    ' own that nothing else sets.
+    Private Enum eShowOnWorkspace
+        NeverShow = 0
+        ShowAsLine = 5
+        ShowAsIcon = 5
+        ShowAsIconYellow = 6
+        ShowAsIconRed = 7
+    End Enum
+
 
     ''' <summary>
     ''' Counts junction items whose marker sits in column 0 (ShowAsIcon). LoadJctDisplay sets it and
@@ -321,7 +332,7 @@ Partial Friend Class WorkspaceDisplayForm
         Dim ListIndex2 As Integer
 
         With SpecialSelect
-            .AllowOnlyObjType = pieDisplayPipesOrJcts.pieDisplayPipes
+            .AllowOnlyObjType = COMPDATA.objtypesEnum.objtypePipe
             For ListIndex = 0 To .LST_ShowPipes.AFTList.Count - 1
                 ListValue = .LST_ShowPipes.AFTList.Item(ListIndex).Value
                 ListIndex2 = LST_ShowPipes.AFTListGetIndex(ListValue)
@@ -369,7 +380,7 @@ Partial Friend Class WorkspaceDisplayForm
         Dim ListIndex2 As Integer
 
         With SpecialSelect
-            .AllowOnlyObjType = pieDisplayPipesOrJcts.pieDisplayJcts
+            .AllowOnlyObjType = COMPDATA.objtypesEnum.objtypeJct
             For ListIndex = 0 To .LST_ShowJcts.AFTList.Count - 1
                 ListValue = .LST_ShowJcts.AFTList.Item(ListIndex).Value
                 ListIndex2 = LST_ShowJcts.AFTListGetIndex(ListValue)

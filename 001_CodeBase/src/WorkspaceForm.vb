@@ -246,6 +246,37 @@ Partial Class WorkspaceForm
         InitializeComponent()
     End Sub
 
+    ''' <summary>
+    ''' The transient colour-map animation of the workspace: the bar shown while an animation layer
+    ''' is visible, the worker that steps the animation (layer changes cancel it) and the time step
+    ''' the workspace shows.
+    ''' </summary>
+    Friend WithEvents BAR_Animation As New Panel With {.Dock = DockStyle.Bottom, .Height = 28, .Visible = False}
+    Friend WithEvents WSAnimationWorker As New System.ComponentModel.BackgroundWorker With {.WorkerSupportsCancellation = True}
+    Friend CurrentStep As Integer
+
+    ''' <summary>
+    ''' Sets the workspace's starting state (Form_Initialize_Renamed) once its controls exist, and
+    ''' adds the animation bar.
+    ''' </summary>
+    Private Sub WorkspaceForm_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Load
+        Form_Initialize_Renamed()
+        Controls.Add(BAR_Animation)
+        SetFonts(Me)
+    End Sub
+
+    ''' <summary>Opens the annotation window on Annot, as a double click on it does; ShowModal waits for it to close.</summary>
+    Friend Sub LoadAnnotationForm(ByVal Annot As CAnnotation, ByVal ShowModal As Boolean)
+        Dim dlg As New AnnotationForm
+        dlg.ParentFormType = Annot.OwnerForm
+        dlg.ShowAnnotation(DiagramWS, Annot.GoAnnotation)
+        If ShowModal Then
+            dlg.ShowDialog()
+        Else
+            dlg.Show()
+        End If
+    End Sub
+
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _
     Protected Overrides Sub Dispose(ByVal Disposing As Boolean)

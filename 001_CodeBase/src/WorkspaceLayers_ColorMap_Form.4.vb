@@ -58,7 +58,7 @@ Partial Friend Class WorkspaceLayers_ColorMap_Form
         'Added a check to avoid crash
         If CMB_Parameter.SelectedIndex < 0 Then Exit Sub
 
-        Dim objParam As OutputParameter
+        Dim objParam As COutputParam
         Dim ParamGroupText As String = CMB_Parameter.AFTListSelectedNameText
         ' Every name shown in the parameter list must be a key of GroupEnumByParameterName. The
         ' Dictionary indexer throws for a missing key.

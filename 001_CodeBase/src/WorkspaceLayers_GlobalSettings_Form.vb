@@ -59,13 +59,13 @@ Public Class WorkspaceLayers_GlobalSettings_Form
             .BindStart()
             ' Each item's value is a textoptEnum key into TextOptions. Handlers look it up by list
             ' index, so items may be added conditionally.
-            .AFTListAdd("Show Analysis Title", Workspace_Layers_Module.WorkspaceLayers_GlobalSettings.textoptEnum.titleDisplayTitleOfAnalysis)
-            .AFTListAdd("Show Input Filename", Workspace_Layers_Module.WorkspaceLayers_GlobalSettings.textoptEnum.titleDisplayFileName)
+            .AFTListAdd("Show Analysis Title", Workspace_Layers_Module.WorkspaceLayers_GlobalSettings.textoptEnum.textoptTitle)
+            .AFTListAdd("Show Input Filename", Workspace_Layers_Module.WorkspaceLayers_GlobalSettings.textoptEnum.textoptFileName)
             Dim val As String = ""
-            Dim appNumberEnum As appNumber = GetAppNumber(val)
+            Dim appNumberEnum As appNumbers = GetAppNumber(val)
             ' The scenario item is listed only when the app number is known.
-            If appNumberEnum <> appNumber.TypeUnknown Then
-                .AFTListAdd("Show Scenario Name", Workspace_Layers_Module.WorkspaceLayers_GlobalSettings.textoptEnum.textoptShowGroupName)
+            If appNumberEnum <> appNumbers.appNumberCurrent Then
+                .AFTListAdd("Show Scenario Name", Workspace_Layers_Module.WorkspaceLayers_GlobalSettings.textoptEnum.textoptScenarioName)
             End If
             .AFTListAdd("Show Units in Legend", Workspace_Layers_Module.WorkspaceLayers_GlobalSettings.textoptEnum.textoptLegendUnits)
             ' The time item is listed only for transient XTS analyses with XTSEnabled.

@@ -48,6 +48,11 @@ Module Workspace_Layers_Module
     ''' Cleared at the end of every LayerAddOrRemoveItems pass, together with
     ''' DuplicateSpecial_CopyLayerStyle.
     ''' </summary>
+    ''' <summary>
+    ''' Set by a duplicate-special that copies layer styles: new objects then take the layer style
+    ''' of their source object instead of the layer's defaults.
+    ''' </summary>
+    Public DuplicateSpecial_CopyLayerStyle As Boolean = False
     Public DuplicateSpecialPipes_SourceTagsByNewTags As New Dictionary(Of Integer, Integer)
     Public DuplicateSpecialJcts_SourceTagsByNewTags As New Dictionary(Of Integer, Integer)
 
@@ -1075,22 +1080,22 @@ Module Workspace_Layers_Module
     Friend Function IsDTParamValidForApp(ByVal paramID As Integer, ByVal OutputGroup As OutputParamGroupEnum) As ParamValidEnum
 
         'Check whether a particular output param ID is valid for a given output group (i.e. if the param ID is present in a particular group)
-        Dim OutputParamGroup As OutputParameter() = GetOutputParamGroupFromGroupNumber(OutputGroup)
+        Dim OutputParamGroup As COutputParam() = GetOutputParamGroupFromGroupNumber(OutputGroup)
         If OutputParamGroup Is Nothing Then
             Return ParamValidEnum.GroupInvalid
         End If
 
         ' create a list of the output params
-        Dim outputparamList As New List(Of OutputParameter)
+        Dim outputparamList As New List(Of COutputParam)
         outputparamList.AddRange(OutputParamGroup)
 
         ' using a LINQ expression, check if the paramID matches any of the output params
-        Dim filteredParams As Object = From param As OutputParameter In outputparamList _
+        Dim filteredParams As Object = From param As COutputParam In outputparamList _
                              Where (Not param Is Nothing) AndAlso param.ID = paramID _
                              Select param
 
         If filteredParams IsNot Nothing Then
-            For Each par As OutputParameter In filteredParams
+            For Each par As COutputParam In filteredParams
                 If par.DisplayStatus >= 0 _
                 AndAlso Not String.IsNullOrEmpty(par.OutputCtrlName) _
                 AndAlso Not par.OutputCtrlName.ToUpper = "UNDEFINED" Then
@@ -1686,7 +1691,7 @@ Module Workspace_Layers_Module
         Next
         For Each GroupKey As OutputParamGroupEnum In LegendSort.Keys
             Dim titletext As String = GetOutputGroupNameFromGroupNumber(GroupKey) & " Units"
-            Dim CurrentGroupParamArray As OutputParameter() = GetOutputParamGroupFromGroupNumber(GroupKey)
+            Dim CurrentGroupParamArray As COutputParam() = GetOutputParamGroupFromGroupNumber(GroupKey)
             Dim LegendLines As New List(Of String)
             For Each SelectedParam As ParameterCombination In LegendSort(GroupKey)
                 ' The ID's absolute value indexes the parameter array, because transient pipe IDs
@@ -1952,6 +1957,18 @@ Module Workspace_Layers_Module
             ' Add throws on a duplicate layer ID.
             ColorMapInfoByLayer.Add(LayerID, New ColorMapInfo(ColorMapStringsByLayerID(LayerID)))
         Next
+    End Sub
+
+    ''' <summary>
+    ''' Saves the user's global layer preferences (GlobalLayerPrefs) in the INI file, as the
+    ''' GlobalLayerSettings line the model file holds, under [GLOBAL LAYER PREFERENCES].
+    ''' </summary>
+    Friend Sub Write_INI_GlobalLayerPrefs()
+        Dim sb As New StringBuilder
+        GlobalLayerPrefs.WriteToFile(sb)
+        Dim Line As String = sb.ToString.Trim
+        Dim rc As Integer = WritePrivateProfileString("GLOBAL LAYER PREFERENCES", "GlobalLayerSettings", Line.Substring(Line.IndexOf("="c) + 1), INI_FileName)
+        If rc = 0 Then MsgBox("The global layer preferences could not be saved in " & INI_FileName & ".", MsgBoxStyle.Exclamation, AFTAppName)
     End Sub
 
     Friend Sub LayerAddColorMapInfo(ByVal NewColorMapInfo As ColorMapInfo)
@@ -2880,7 +2897,7 @@ Module Workspace_Layers_Module
     ''' matching line there.
     ''' </summary>
     Private Sub LayersImportStarted(Optional ByVal InitialAnalysis As Boolean = False)
-        formCancel = New Cancel_Form
+        formCancel = New CancelForm
         formCancel.Show()
         Dim tempMessage As String = "Importing visual settings to Workspace Layers. This may take a minute..."
         If InitialAnalysis Then tempMessage = "Analyzing selected scenarios to determine number of layers to import. One moment..."
@@ -2994,6 +3011,8 @@ Module Workspace_Layers_Module
         Standard = 0 ' Standard object highlighting layer 
         ColorResultsAnimations = 1 ' This category will contain colormap and animations
         ScenarioComparison = 2 '  new layers that are added to for scenario color comparisons and display of a scenario
+        Archetype = 3 ' archetype and hyperlink layers: categories the layer list tests for; nothing here creates them
+        layerCatHyperlink = 4
     End Enum
 
     Friend Enum ParamValidEnum
@@ -3453,7 +3472,7 @@ Module Workspace_Layers_Module
 
 #Region "End of Layer Code"
     Friend VersionNumForLayersImport As Integer
-    Private formCancel As Cancel_Form
+    Private formCancel As CancelForm
     Friend CanShowLayersImportFlyout As Boolean = False
     Friend IsLayersImportFlyoutShown As Boolean = False
     Friend LayersImportInProgress As Boolean = False 'Used in program state saves

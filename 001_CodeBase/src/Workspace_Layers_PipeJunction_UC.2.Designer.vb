@@ -2,8 +2,8 @@ Partial Class Workspace_Layers_PipeJunction_UC
     Inherits System.Windows.Forms.UserControl
 
     Friend WithEvents pnl_Bottom As System.Windows.Forms.Panel
-    Public WithEvents pnl_ShowPipes As AFTPanel
-    Public WithEvents pnl_ShowJcts As AFTPanel
+    Friend WithEvents pnl_ShowPipes As AFTPanel
+    Friend WithEvents pnl_ShowJcts As AFTPanel
     Public WithEvents BTN_SelectJcts_All As System.Windows.Forms.Button
     Public WithEvents BTN_SelectJcts_None As System.Windows.Forms.Button
     Public WithEvents BTN_SelectJcts_Invert As System.Windows.Forms.Button

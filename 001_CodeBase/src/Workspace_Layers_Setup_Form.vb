@@ -419,21 +419,21 @@ Public Class Workspace_Layers_Setup_Form
         ' help.
         Dim CurrentSection As Object = AccordionControl.Tag.Tag
         If CurrentSection = CurrentControlEnum.Annotations Then
-            HelpSource.RENVEVIAHelp.Item(HelpSource.HelpEnum.Layers_SettingsAnnotations).OpenHelpFile()
+            HelpSource.AFTHelp.Item(HelpSource.HelpEnum.Layers_SettingsAnnotations).OpenHelpFile()
         ElseIf CurrentSection = CurrentControlEnum.ColorMap Then
-            HelpSource.RENVEVIAHelp.Item(HelpSource.HelpEnum.Layers_SettingsColorMap).OpenHelpFile
+            HelpSource.AFTHelp.Item(HelpSource.HelpEnum.Layers_SettingsColorMap).OpenHelpFile
         ElseIf CurrentSection = CurrentControlEnum.DisplayTextControlJcts Then
-            HelpSource.RENVEVIAHelp.Item(HelpSource.HelpEnum.Layers_SettingsDisplayTextControlJcts).OpenHelpFile
+            HelpSource.AFTHelp.Item(HelpSource.HelpEnum.Layers_SettingsDisplayTextControlJcts).OpenHelpFile
         ElseIf CurrentSection = CurrentControlEnum.DisplayTextControlPipes Then
-            HelpSource.RENVEVIAHelp.Item(HelpSource.HelpEnum.Layers_SettingsDisplayTextControlPipes).OpenHelpFile
+            HelpSource.AFTHelp.Item(HelpSource.HelpEnum.Layers_SettingsDisplayTextControlPipes).OpenHelpFile
         ElseIf CurrentSection = CurrentControlEnum.DisplayTextObjects Then
-            HelpSource.RENVEVIAHelp.Item(HelpSource.HelpEnum.Layers_SettingsDisplayTextObjects).OpenHelpFile
+            HelpSource.AFTHelp.Item(HelpSource.HelpEnum.Layers_SettingsDisplayTextObjects).OpenHelpFile
         ElseIf CurrentSection = CurrentControlEnum.Drawings Then
-            HelpSource.RENVEVIAHelp.Item(HelpSource.HelpEnum.Layers_SettingsDrawings).OpenHelpFile
+            HelpSource.AFTHelp.Item(HelpSource.HelpEnum.Layers_SettingsDrawings).OpenHelpFile
         ElseIf CurrentSection = CurrentControlEnum.PipesAndJunctions Then
-            HelpSource.RENVEVIAHelp.Item(HelpSource.HelpEnum.Layers_SettingsPipesAndJunctions).OpenHelpFile
+            HelpSource.AFTHelp.Item(HelpSource.HelpEnum.Layers_SettingsPipesAndJunctions).OpenHelpFile
         ElseIf CurrentSection = CurrentControlEnum.ScenarioComparison Then
-            HelpSource.RENVEVIAHelp.Item(HelpSource.HelpEnum.Layers_SettingsScenarioComparison).OpenHelpFile
+            HelpSource.AFTHelp.Item(HelpSource.HelpEnum.Layers_SettingsScenarioComparison).OpenHelpFile
         End If
 
     End Sub

@@ -232,7 +232,7 @@ Partial Public Class Workspace_Layers_UC
             ' Detached or it is a color map or archetype.
             If e.Node Is e.Node.ParentNode.LastNode Then
                 'New layer node
-                If lr.RowState <> DataRowState.Detached AndAlso lr.LayerCategory <> LayerCategoryEnum.ColorMap AndAlso Not lr.LayerCategory = LayerCategoryEnum.Archetype Then
+                If lr.RowState <> DataRowState.Detached AndAlso lr.LayerCategory <> LayerCategoryEnum.ColorResultsAnimations AndAlso Not lr.LayerCategory = LayerCategoryEnum.Archetype Then
                     e.Appearance.FontStyleDelta = FontStyle.Bold
                 End If
 
@@ -332,7 +332,7 @@ Partial Public Class Workspace_Layers_UC
                     tn.SetValue(cl_LayerVisible, lr.LayerVisible)
                     ' Archetype and color map layers keep their current editable state. Only
                     ' visibility is restored for them.
-                    If lr.LayerCategory <> LayerCategoryEnum.Archetype And lr.LayerCategory <> LayerCategoryEnum.ColorMap Then
+                    If lr.LayerCategory <> LayerCategoryEnum.Archetype And lr.LayerCategory <> LayerCategoryEnum.ColorResultsAnimations Then
                         lr.LayerEditable = Snapshot.LayerStatesDict.Item(lr.LayerID).Item2
                         tn.SetValue(cl_LayerEditable, lr.LayerEditable)
                     End If
@@ -341,7 +341,7 @@ Partial Public Class Workspace_Layers_UC
                     'Not in LayerPreset (snapshot) - make it not visible and not editable
                     lr.LayerVisible = False
                     tn.SetValue(cl_LayerVisible, False)
-                    If lr.LayerCategory <> LayerCategoryEnum.Archetype And lr.LayerCategory <> LayerCategoryEnum.ColorMap Then
+                    If lr.LayerCategory <> LayerCategoryEnum.Archetype And lr.LayerCategory <> LayerCategoryEnum.ColorResultsAnimations Then
                         lr.LayerEditable = False
                         tn.SetValue(cl_LayerEditable, False)
                     End If
@@ -402,7 +402,7 @@ Partial Public Class Workspace_Layers_UC
         ' the diagram has a selection.
         If e.Button = MouseButtons.Right Then
             TreeList_Layer.FocusedNode = tn
-            If lr.LayerCategory = LayerCategoryEnum.ColorMap Then
+            If lr.LayerCategory = LayerCategoryEnum.ColorResultsAnimations Then
                 bbl_ShowHideLayer.Visibility = DevExpress.XtraBars.BarItemVisibility.Never
                 bbl_NewStandardLayer.Visibility = DevExpress.XtraBars.BarItemVisibility.Never
                 bbl_NewStandardFromWS.Visibility = DevExpress.XtraBars.BarItemVisibility.Never
@@ -496,7 +496,7 @@ Partial Public Class Workspace_Layers_UC
 
             Dim lr As Workspace_Layers_DS.LayerRow = CType(Node.Tag, Workspace_Layers_DS.LayerRow)
             ' Color map settings need less room, so that form is 400 high instead of 668.
-            If lr.LayerCategory = LayerCategoryEnum.ColorMap Then
+            If lr.LayerCategory = LayerCategoryEnum.ColorResultsAnimations Then
                 frmWorkspaceLayersSetup.Height = 400
             Else
                 frmWorkspaceLayersSetup.Height = 668
@@ -507,7 +507,7 @@ Partial Public Class Workspace_Layers_UC
             If frmWorkspaceLayersSetup.Visible Then
 
             Else
-                If lr.LayerCategory = LayerCategoryEnum.ColorMap Then
+                If lr.LayerCategory = LayerCategoryEnum.ColorResultsAnimations Then
                     'Place top of form near color map layers
                     frmWorkspaceLayersSetup.Top = Me.PointToScreen(New Point(0, pnlLayerGroup.Top)).Y + 50
                 Else
@@ -592,7 +592,7 @@ Partial Public Class Workspace_Layers_UC
         End If
         If hinfo.Column Is cl_Options And hinfo.Node.Level > 0 Then
             Cursor = Cursors.Hand
-        ElseIf (hinfo.Node.GetValue(clLayerName) = LayerCategoryEnum.ColorMap OrElse Not hinfo.Node.GetValue(cl_LayerVisible)) And hinfo.Column Is cl_LayerEditable Then
+        ElseIf (hinfo.Node.GetValue(clLayerName) = LayerCategoryEnum.ColorResultsAnimations OrElse Not hinfo.Node.GetValue(cl_LayerVisible)) And hinfo.Column Is cl_LayerEditable Then
             Cursor = Cursors.Default
         ElseIf (hinfo.Column Is cl_LayerEditable Or hinfo.Column Is cl_LayerVisible) And hinfo.Node.GetValue(hinfo.Column) IsNot Nothing Then
             Cursor = Cursors.Hand

@@ -146,7 +146,7 @@ Partial Public Class Workspace_Layers_UC
             Dim layerrowtemp As Workspace_Layers_DS.LayerRow = node.Tag
             If layerrowtemp Is Nothing Then
             Else
-                If (layerrowtemp.LayerCategory = LayerCategoryEnum.ColorMap) Or (layerrowtemp.LayerCategory = LayerCategoryEnum.AnimatedColorMap) Then
+                If (layerrowtemp.LayerCategory = LayerCategoryEnum.ColorResultsAnimations) Or (layerrowtemp.LayerCategory = LayerCategoryEnum.ColorResultsAnimations) Then
                     If layerrowtemp.LayerVisible = True Then
                         If layerrowtemp Is layerrow Then
                             'don't turn this off, it is the color map still being shown
@@ -314,7 +314,7 @@ Partial Public Class Workspace_Layers_UC
                 If e.Value = True Then
                     ' Only one colour-map layer may be visible, so any other visible ColorMap or
                     ' AnimatedColorMap layer is hidden before this one is shown.
-                    If layerrow.LayerCategory = LayerCategoryEnum.ColorMap Or layerrow.LayerCategory = LayerCategoryEnum.AnimatedColorMap Then ColorMapLayerVisibilityCheck(layerrow)
+                    If layerrow.LayerCategory = LayerCategoryEnum.ColorResultsAnimations Or layerrow.LayerCategory = LayerCategoryEnum.ColorResultsAnimations Then ColorMapLayerVisibilityCheck(layerrow)
                     layerrow.LayerVisible = True
                 ElseIf e.Value = False Then
                     layerrow.LayerVisible = False
@@ -374,7 +374,7 @@ Partial Public Class Workspace_Layers_UC
     ''' </summary>
     Friend Function CurrentColorMapLayerID() As Integer
         For Each layerrow As Workspace_Layers_DS.LayerRow In WorkspaceLayersDS.Layer.Rows
-            If layerrow.LayerCategory = LayerCategoryEnum.ColorMap AndAlso layerrow.LayerVisible = True Then
+            If layerrow.LayerCategory = LayerCategoryEnum.ColorResultsAnimations AndAlso layerrow.LayerVisible = True Then
                 Return layerrow.LayerID
             End If
         Next

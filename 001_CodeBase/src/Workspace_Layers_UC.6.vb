@@ -431,7 +431,7 @@ Partial Public Class Workspace_Layers_UC
                 CMInfo = ColorMapInfoByLayer.Item(hitInfo.Node.GetValue(cl_LayerID))
             End If
 
-            Dim outputParam As OutputParameter
+            Dim outputParam As COutputParam
             ' With no colour map info for the layer, no tooltip is shown.
             If CMInfo Is Nothing Then Return
             Select Case CMInfo.Group

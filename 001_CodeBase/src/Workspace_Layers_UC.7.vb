@@ -76,14 +76,14 @@ Partial Public Class Workspace_Layers_UC
         For Each TreeList_Node As DevExpress.XtraTreeList.Nodes.TreeListNode In TreeList_Root.Nodes
             Dim LayerRow As Workspace_Layers_DS.LayerRow = WorkspaceLayersDS.Layer.FindByLayerID(TreeList_Node.GetValue(cl_LayerID))
             ' Only equipment layers get a colour-map warning; image 13 is the warning image.
-            If LayerRow.LayerCategory = LayerCategoryEnum.layerCatEquip Then
+            If LayerRow.LayerCategory = LayerCategoryEnum.ColorResultsAnimations Then
                 If Not (ColorMapInfoByLayer.ContainsKey(LayerRow.LayerID)) Then
                     TreeList_Node.ImageIndex = 13
                     TreeList_Node.SelectImageIndex = 13
                 Else
                     Dim ColorMapInfo As ColorMapInfo = ColorMapInfoByLayer.Item(LayerRow.LayerID)
                     Dim ParamGroup As OutputParamGroupEnum = ColorMapInfo.Group
-                    Dim OutputParam As OutputParameter
+                    Dim OutputParam As COutputParam
                     If Not ColorMapInfo.IsAnimLayer Then
                         If ParamGroup = OutputParamGroupEnum.paramGroupPipe Then
                             OutputParam = PipeOutputParams(ColorMapInfo.ParamID)
@@ -136,7 +136,7 @@ Partial Public Class Workspace_Layers_UC
                 If Snapshot.LayerStatesDict.Keys.Contains(LayerRow.LayerID) Then
                     ' The snapshot gets image 1 as soon as it holds a True Item1 state for any
                     ' equipment layer, and image 0 otherwise.
-                    If LayerRow.LayerCategory = LayerCategoryEnum.layerCatEquip AndAlso Snapshot.LayerStatesDict(LayerRow.LayerID).Item1 Then
+                    If LayerRow.LayerCategory = LayerCategoryEnum.ColorResultsAnimations AndAlso Snapshot.LayerStatesDict(LayerRow.LayerID).Item1 Then
                         ImageIndex = 1
                         Exit For
                     ElseIf LayerRow.LayerCategory = LayerCategoryEnum.layerCatHyperlink AndAlso Snapshot.LayerStatesDict(LayerRow.LayerID).Item1 Then
@@ -179,7 +179,7 @@ Partial Public Class Workspace_Layers_UC
         For Each ListNode As TreeListNode In TreeList_LayerList
             If ListNode.Level > 0 Then
                 Dim LayerRow As Workspace_Layers_DS.LayerRow = ListNode.Tag
-                If LayerRow.LayerCategory = LayerCategoryEnum.layerCatEquip AndAlso LayerRow.LayerVisible Then
+                If LayerRow.LayerCategory = LayerCategoryEnum.ColorResultsAnimations AndAlso LayerRow.LayerVisible Then
                     ShowOptions(ListNode)
                     Exit Sub
                 End If

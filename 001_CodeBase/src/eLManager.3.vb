@@ -81,13 +81,13 @@ Partial Class eLManager
                 End Try
 
                 Try
-                    Dim card As New General_Info_Form
+                    Dim card As New InfoForm
                     Dim sr() As String
                     sr = Me.Logstring.Split(vbCrLf)
                     card.BTN_OK.Text = "Retry"
                     card.BTN_Cancel.Text = "Close"
                     card.LBL_Question.Text = Me.txtStatus.Text & Chr(13) & Chr(10) & "Your Activation attempt was unsuccessful. " + Chr(13) + Chr(10) + "Select 'Retry' to try again. Select 'Close' to exit."
-                    card.ShowOKCancelWithArray(sr, sr.Length - 1, True, False)
+                    card.ShowOKCancelWithArray(sr, sr.Length - 1, True)
                     card.BTN_File.Visible = False
                     card.BTN_Copy.AutoSize = True
                     card.BTN_Copy.Text = "Copy to Clipboard"

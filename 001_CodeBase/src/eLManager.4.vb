@@ -19,8 +19,8 @@ Partial Friend Class eLManager
         CancelAndExit = False
         Dim ComputerID As String
         Dim errormsg As String
-        Dim retval As Ralvevex.ErrorCodes
-        Dim fstatus As Ralvevex.FEATSTATUS
+        Dim retval As Shafer.ErrorCodes
+        Dim fstatus As Shafer.FEATSTATUS
         Dim status As String
         Dim status2 As String
 
@@ -37,13 +37,13 @@ Partial Friend Class eLManager
 
         ShowStatus("Getting ComputerID...")
         ComputerID = ""
-        oRalvevex.NSAGetComputerID(ComputerID)
+        oShafer.NSAGetComputerID(ComputerID)
         txtComputerID.Text = ComputerID
 
         Dim expireDate As String
         expireDate = ""
         ShowStatus("Getting Expiration Date...")
-        oRalvevex.GetSubscriptionExpiryDate(expireDate)
+        oShafer.GetSubscriptionExpiryDate(expireDate)
         ' The expiry date is formatted only when the call leaves a value; otherwise the box is
         ' cleared.
         If IsNothing(expireDate) Then
@@ -148,18 +148,18 @@ Partial Friend Class eLManager
             If elLicenseActivated Then
 
                 If elLicenseStandalone Then
-                    retval = oRalvevex.GetFeatureStatus(elFeatures(Key).Code, fstatus)
+                    retval = oShafer.GetFeatureStatus(elFeatures(Key).Code, fstatus)
 
                     ' Any nonzero return code counts as a failure, and its message becomes the
                     ' logged status.
                     If retval Then
                         errormsg = ""
-                        Ralvevex.GetErrorMessage(retval, errormsg)
+                        Shafer.GetErrorMessage(retval, errormsg)
                         status2 = errormsg
                         Version = "Not Available (see log)"
                     Else
 
-                        If fstatus <> Ralvevex.FEATSTATUS.FEATSTATUS_AUTH Then
+                        If fstatus <> Shafer.FEATSTATUS.FEATSTATUS_AUTH Then
 
                             Version = elGetFeatureStatus(fstatus)
                             status2 = elGetFeatureStatus(fstatus)
@@ -191,20 +191,20 @@ Partial Friend Class eLManager
 
                     ' In network mode, a feature this session does not hold is checked out briefly
                     ' to learn its state.
-                    retval = oRalvevex.GetFeatureStatus(Key, fstatus)
+                    retval = oShafer.GetFeatureStatus(Key, fstatus)
 
-                    If fstatus <> Ralvevex.FEATSTATUS.FEATSTATUS_AUTH Then
+                    If fstatus <> Shafer.FEATSTATUS.FEATSTATUS_AUTH Then
 
-                        retval = oRalvevex.CheckoutFloatingFeature(elLicenseCode, Key, fstatus)
+                        retval = oShafer.CheckoutFloatingFeature(elLicenseCode, Key, fstatus)
 
                         If retval Then
                             errormsg = ""
-                            Ralvevex.GetErrorMessage(retval, errormsg)
+                            Shafer.GetErrorMessage(retval, errormsg)
                             status2 = errormsg
                             Version = "Not Available (see log)"
                         Else
 
-                            If fstatus <> Ralvevex.FEATSTATUS.FEATSTATUS_AUTH Then
+                            If fstatus <> Shafer.FEATSTATUS.FEATSTATUS_AUTH Then
 
                                 Version = "Checked Out by Someone"
                                 status2 = elGetFeatureStatus(fstatus)
@@ -229,10 +229,10 @@ Partial Friend Class eLManager
                         End If
                         ' The probe checkout is always checked back in, even after a failed
                         ' checkout, so filling the grid never keeps a seat.
-                        retval = oRalvevex.CheckinFloatingFeature(elLicenseCode, Key)
+                        retval = oShafer.CheckinFloatingFeature(elLicenseCode, Key)
                     Else
 
-                        If fstatus <> Ralvevex.FEATSTATUS.FEATSTATUS_AUTH Then
+                        If fstatus <> Shafer.FEATSTATUS.FEATSTATUS_AUTH Then
                             Version = "Checked Out by Someone"
                             status2 = elGetFeatureStatus(fstatus)
 
@@ -300,7 +300,7 @@ Partial Friend Class eLManager
 
         ShowStatus("Checking License...")
 
-        Dim lStatus As Ralvevex.LicenseStatus
+        Dim lStatus As Shafer.LicenseStatus
         If elCheckLicenseStatus(lStatus, OutMessage) Then
 
             ' The status name is upper-cased and "SOAP" is removed before proper-casing. For
@@ -485,18 +485,18 @@ Partial Friend Class eLManager
         If Not (grdFeatures.Rows(row).Cells("clStatus").Value = "Available" Or grdFeatures.Rows(row).Cells("clStatus").Value = "Checked Out By Me") Then Exit Sub
 
         Dim errorcode As Integer
-        Dim fstate As Ralvevex.FEATSTATUS
+        Dim fstate As Shafer.FEATSTATUS
         If Action = CheckState.Indeterminate Then
 
             'keep checks as they are 
             If grdFeatures.Rows(row).Cells("clStatus").Value = "Available" Then
 
                 ShowStatus("Checking Out " & grdFeatures.Rows(row).Cells("clFeature").Value.trim)
-                errorcode = oRalvevex.CheckoutFloatingFeature(elLicenseCode, CType(grdFeatures.Rows(row).Cells("clFeature").Tag, String), fstate)
+                errorcode = oShafer.CheckoutFloatingFeature(elLicenseCode, CType(grdFeatures.Rows(row).Cells("clFeature").Tag, String), fstate)
 
                 ' After a check-out, the row shows the state the library returned, not the error
                 ' code.
-                If fstate = Ralvevex.FEATSTATUS.FEATSTATUS_AUTH Then
+                If fstate = Shafer.FEATSTATUS.FEATSTATUS_AUTH Then
                     grdFeatures.Rows(row).Cells("clStatus").Value = "Checked Out By Me"
                 Else
                     grdFeatures.Rows(row).Cells("clStatus").Value = elGetFeatureStatus(fstate)
@@ -504,7 +504,7 @@ Partial Friend Class eLManager
 
             ElseIf grdFeatures.Rows(row).Cells("clStatus").Value = "Checked Out By Me" Then
                 ShowStatus("Checking In " & grdFeatures.Rows(row).Cells("clFeature").Value.trim)
-                errorcode = oRalvevex.CheckinFloatingFeature(elLicenseCode, CType(grdFeatures.Rows(row).Cells("clFeature").Tag, String))
+                errorcode = oShafer.CheckinFloatingFeature(elLicenseCode, CType(grdFeatures.Rows(row).Cells("clFeature").Tag, String))
                 ' The row is set to "Available" whatever code the check-in returns.
                 grdFeatures.Rows(row).Cells("clStatus").Value = "Available"
             End If
@@ -515,8 +515,8 @@ Partial Friend Class eLManager
 
             Else
                 ShowStatus("Checking Out " & grdFeatures.Rows(row).Cells("clFeature").Value.trim)
-                errorcode = oRalvevex.CheckoutFloatingFeature(elLicenseCode, CType(grdFeatures.Rows(row).Cells("clFeature").Tag, String), fstate)
-                If fstate = Ralvevex.FEATSTATUS.FEATSTATUS_AUTH Then
+                errorcode = oShafer.CheckoutFloatingFeature(elLicenseCode, CType(grdFeatures.Rows(row).Cells("clFeature").Tag, String), fstate)
+                If fstate = Shafer.FEATSTATUS.FEATSTATUS_AUTH Then
                     grdFeatures.Rows(row).Cells("clStatus").Value = "Checked Out By Me"
                 Else
                     grdFeatures.Rows(row).Cells("clStatus").Value = elGetFeatureStatus(fstate)
@@ -530,7 +530,7 @@ Partial Friend Class eLManager
 
             Else
                 ShowStatus("Checking In " & grdFeatures.Rows(row).Cells("clFeature").Value.trim)
-                errorcode = oRalvevex.CheckinFloatingFeature(elLicenseCode, CType(grdFeatures.Rows(row).Cells("clFeature").Tag, String))
+                errorcode = oShafer.CheckinFloatingFeature(elLicenseCode, CType(grdFeatures.Rows(row).Cells("clFeature").Tag, String))
                 grdFeatures.Rows(row).Cells("clStatus").Value = "Available"
             End If
 
@@ -718,4 +718,16 @@ Partial Friend Class eLManager
     Private Sub LinkLabel1_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs)
         Process.Start("https://www.activationportal.me/selfservice/activation.aspx?Type=1&cid=CUSTOMER_ID&pid=PRODUCT_ID&lang=en-US")
     End Sub
+    ' The session state shown in the status list: remote session and virtual machine checks.
+    Private elVirtualOK As Boolean
+    Private elVirtualCode As String = "No Code"
+    Private elVirtualCodeMatch As Boolean
+    Private elRemoteOK As Boolean
+    ' Features are checked out while this window is open; the checkout clock counts from its start.
+    Private ReadOnly elLeaseStart As Date = Now
+
+    ' Seconds the features have been checked out.
+    Private Function elCheckLease() As Long
+        Return CLng((Now - elLeaseStart).TotalSeconds)
+    End Function
 End Class

@@ -78,7 +78,7 @@ Public Class wrkSpacetools
         TopLevel = True
         ShowInTaskbar = False
     End Sub
-    Public Sub LoadTools(ByVal t As AFTPanel)
+    Friend Sub LoadTools(ByVal t As AFTPanel)
         ' The side is saved before Fill replaces it, so Load can place the window. LoadTools must
         ' run before the form is shown.
         lastdock = t.Dock

@@ -141,6 +141,40 @@ Friend Class AFTComboBox
         End If
     End Sub
     ''' <summary>
+    ''' Selected True selects the entry whose name matches (case and surrounding spaces ignored);
+    ''' False clears the selection when that entry is the selected one. With no match nothing
+    ''' changes.
+    ''' </summary>
+    Friend Sub AFTListSetSelectedItem(ByVal name As String, ByVal selected As Boolean)
+
+        For i = 0 To Items.Count - 1
+            If ToUpperAFT(name).Trim = ToUpperAFT(CType(Items(i), AFTListItem).Name).Trim Then
+                If selected Then
+                    SelectedIndex = i
+                ElseIf SelectedIndex = i Then
+                    SelectedIndex = -1
+                End If
+                Exit Sub
+            End If
+        Next
+
+    End Sub
+
+    Friend Sub AFTListSetSelectedItem(ByVal value As Integer, ByVal selected As Boolean)
+
+        For i = 0 To Items.Count - 1
+            If value = CType(Items(i), AFTListItem).Value Then
+                If selected Then
+                    SelectedIndex = i
+                ElseIf SelectedIndex = i Then
+                    SelectedIndex = -1
+                End If
+                Exit Sub
+            End If
+        Next
+
+    End Sub
+    ''' <summary>
     ''' An empty string when nothing is selected, and -1 from AFTListSelectedValue.
     ''' </summary>
     Public Function AFTListSelectedNameText() As String

@@ -198,6 +198,32 @@ Friend Class AFTListBox
 
     End Sub
     ''' <summary>
+    ''' Sets the selection state of the entry whose name matches (case and surrounding spaces
+    ''' ignored), leaving the other entries as they are, so it also works with multiple
+    ''' selection. With no match nothing changes.
+    ''' </summary>
+    Friend Sub AFTListSetSelectedItem(ByVal name As String, ByVal selected As Boolean)
+
+        For i = 0 To Items.Count - 1
+            If ToUpperAFT(name).Trim = ToUpperAFT(CType(Items(i), AFTListItem).Name).Trim Then
+                SetSelected(i, selected)
+                Exit Sub
+            End If
+        Next
+
+    End Sub
+
+    Friend Sub AFTListSetSelectedItem(ByVal value As Integer, ByVal selected As Boolean)
+
+        For i = 0 To Items.Count - 1
+            If value = CType(Items(i), AFTListItem).Value Then
+                SetSelected(i, selected)
+                Exit Sub
+            End If
+        Next
+
+    End Sub
+    ''' <summary>
     ''' Looks through every selected item, so it also works with multiple selection. The ByRef
     ''' argument is never written.
     ''' </summary>
@@ -248,6 +274,19 @@ Friend Class AFTListBox
         End Try
 
     End Function
+    ''' <summary>
+    ''' Removes the first entry holding this value; a value not in the list removes nothing.
+    ''' </summary>
+    Friend Sub AFTDeleteItem(ByVal value As Integer)
+
+        For i = 0 To AFTList.Count - 1
+            If AFTList(i).Value = value Then
+                AFTList.RemoveAt(i)
+                Exit Sub
+            End If
+        Next
+
+    End Sub
     ''' <summary>
     ''' The selected items are copied first, because removing from AFTList changes SelectedItems
     ''' while it is being walked. Removal finds each item by reference.

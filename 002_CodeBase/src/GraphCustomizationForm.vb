@@ -341,7 +341,7 @@ Friend Class GraphCustomizationForm
         comboBox.SelectedIndex = 0
 
         'Get the default dropdown width
-        Dim g As Graphics = Me.CreateGraphics
+        Dim g As System.Drawing.Graphics = Me.CreateGraphics
         ' The width fits the longest label plus two wide characters of margin.
         comboBox.DropDownWidth = CInt(g.MeasureString("Star (10-pointed)" & "WW", comboBox.Font).Width)
     End Sub

@@ -40,6 +40,8 @@ Module USBKeyMod
         aftHASPKeyTypeNet50
         aftHASPKeyTypeNet250
         aftHASPKeyTypeTime
+        ' No key type recorded in the INI file (Get_INI_LastKeyType's -1).
+        aftHASPKeyTypeNone = -1
     End Enum
 
     ''' <summary>

@@ -117,11 +117,15 @@ Namespace C1.Win.C1Command
         Public Property SplitterWidth As Integer
         Public Property TabAreaSpacing As Integer
         Public Property TabSizeMode As TabSizeModeEnum
-        Public Property ScrollToSelectedTab As Boolean
         Public Property BorderStyle As BorderStyle
 
         Public Sub New()
             _pages = New C1DockingTabPages(Me)
+        End Sub
+
+        ' Brings the selected tab into the visible strip of tabs.
+        Public Sub ScrollToSelectedTab()
+            If SelectedTab IsNot Nothing Then SelectTab(SelectedTab)
         End Sub
 
         Public Shadows ReadOnly Property TabPages As C1DockingTabPages

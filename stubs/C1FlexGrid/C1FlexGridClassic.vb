@@ -628,6 +628,12 @@ Namespace C1.Win.C1FlexGrid.Classic
             If rowSel >= 0 AndAlso colSel >= 0 Then SetCursor(rowSel, colSel, True)
         End Sub
 
+        ' Selects the range and, when show is True, scrolls its first cell into view.
+        Public Overloads Sub [Select](ByVal row As Integer, ByVal col As Integer, ByVal rowSel As Integer, ByVal colSel As Integer, ByVal show As Boolean)
+            [Select](row, col, rowSel, colSel)
+            If show Then ShowCell(row, col)
+        End Sub
+
         Public ReadOnly Property Selection As CellRange
             Get
                 Return New CellRange(Me, CurRow, CurCol, SelRow, SelCol)

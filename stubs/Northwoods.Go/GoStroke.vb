@@ -97,6 +97,10 @@ Namespace Northwoods.Go
             Return mPoints.Count - 1
         End Function
 
+        Public Function AddPoint(x As Single, y As Single) As Integer
+            Return AddPoint(New PointF(x, y))
+        End Function
+
         Public Overridable Sub InsertPoint(i As Integer, p As PointF)
             Dim old As PointF() = mPoints.ToArray()
             mPoints.Insert(i, p)

@@ -213,6 +213,18 @@ Namespace Northwoods.Go
         Public Property ExternalDragDropsOnEnter As Boolean
         Public Property ContextClickSingleSelection As Boolean = True
         Public Property Border3DStyle As Border3DStyle = Border3DStyle.Flat
+
+        Private mDefaultCursor As Cursor = Cursors.Default
+        ''' <summary>The cursor the view shows when no tool shows another; setting it shows it at once.</summary>
+        Public Shadows Property DefaultCursor As Cursor
+            Get
+                Return mDefaultCursor
+            End Get
+            Set(value As Cursor)
+                mDefaultCursor = value
+                Cursor = value
+            End Set
+        End Property
         Public Property BorderStyle As BorderStyle = BorderStyle.None
         Private mShowH As GoViewScrollBarVisibility = GoViewScrollBarVisibility.IfNeeded
         Public Property ShowHorizontalScrollBar As GoViewScrollBarVisibility

@@ -140,6 +140,11 @@ Namespace AnalysisSetup
         Inherits DataSection
 
         Friend fm As ComponentData.TransientControlStyle
+
+        ' Values of TransientControlStyle.DifferenceMethod (0 forward, otherwise central).
+        Private Enum differenceMethodEnum
+            forwardDifference = 0
+        End Enum
         Sub New()
             ' A new instance starts as a copy of the current global transient settings.
             fm.CopyMeFrom(ComponentData.TransientControl)

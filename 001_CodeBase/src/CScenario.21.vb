@@ -1,0 +1,611 @@
+Option Strict Off
+Option Explicit On
+
+Partial Friend Class CScenario
+
+#Region "Fields"
+    Public Notes As String
+    Public DisconnectedFlag As Boolean
+    Public ReadOnlyScenarioFlag As Integer
+    Public IncludeInBatchFile As Boolean
+    Public ScenarioDataSavedFlag As Boolean
+
+    ''' <summary>
+    ''' Order (1 up) and colour of this scenario in multi-scenario output. 0 means not shown.
+    ''' </summary>
+    Public OutputDisplayOrder As Integer
+    Public OutputDisplayColor As System.Drawing.Color
+
+    ''' <summary>
+    ''' Used by the scenario manager tree while it is rebuilt: DoneFlag marks a scenario already
+    ''' placed, TreeNodeIndex its node (-1 when not placed).
+    ''' </summary>
+    Public DoneFlag As Boolean
+    Public TreeNodeIndex As Integer
+
+    ''' <summary>
+    ''' Index this scenario is written under when the manager writes a pruned list; 0 when it is
+    ''' not part of it.
+    ''' </summary>
+    Public PrunedScenarioIndex As Integer
+
+    Public ScenarioLayerPresetID As Integer
+
+    ''' <summary>
+    ''' File name (no folder) of the scenario's knowledge base output file; the file lies in the
+    ''' model's folder.
+    ''' </summary>
+    Public KBaseOutputFileName As String
+
+    Private mvarTransientOutputFileName As String
+
+    ''' <summary>
+    ''' Set once the full data strings of the total junction and pipe lists are built, so a
+    ''' caller that reads many scenarios builds them only once. ClearScenarioPipeJctTotalDoneFlags
+    ''' clears it.
+    ''' </summary>
+    Public ScenarioPipeJctTotalDone As Boolean
+    Public ScenarioUDTslDone As Boolean
+#End Region
+
+#Region "Properties"
+    Public ReadOnly Property KBaseOutputFileNameFullPath() As String
+        Get
+            If Len(KBaseOutputFileName) = 0 Then Return ""
+            Return ProjectDir & "\" & KBaseOutputFileName
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' File name (no folder) of the transient output file. Setting it also sets
+    ''' TransientOutputFileNameFullPath to the file in the model's folder ("" for no file).
+    ''' </summary>
+    Public Property TransientOutputFileName() As String
+        Get
+            TransientOutputFileName = mvarTransientOutputFileName
+        End Get
+        Set(ByVal Value As String)
+            mvarTransientOutputFileName = Value
+            If Len(Value) > 0 Then
+                mvarTransientOutputFileNameFullPath = ProjectDir & "\" & Value
+            Else
+                mvarTransientOutputFileNameFullPath = ""
+            End If
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' The scenario's groups, 1 to NumScenarioGroups.
+    ''' </summary>
+    Public ReadOnly Property ScenarioGroup(ByVal Index As Integer) As CGroup
+        Get
+            If Index > 0 And Index <= NumScenarioGroups Then ScenarioGroup = mvarScenarioGroup(Index)
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' True when at least one set of results is archived for this scenario.
+    ''' </summary>
+    Public ReadOnly Property IsThereOutputDataAvailable() As Boolean
+        Get
+            IsThereOutputDataAvailable = (mvarNumArchiveSets > 0)
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' True when the scenario's transient output file is on disk.
+    ''' </summary>
+    Public ReadOnly Property DoesOutFileExist() As Boolean
+        Get
+            If Len(mvarTransientOutputFileNameFullPath) = 0 Then Return False
+            Return CBool(FileExists(mvarTransientOutputFileNameFullPath))
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' Own data (Full False, 1 to NumScenarioJcts) or full data of the total list (Full True, 1
+    ''' to NumScenarioJctsTotal) of a junction. Out of range gives "".
+    ''' </summary>
+    Public ReadOnly Property ScenarioJctData(ByVal Index As Integer, ByVal Full As Boolean) As String
+        Get
+            ScenarioJctData = ""
+            If Full Then
+                If Index > 0 And Index <= NumScenarioJctsTotal Then ScenarioJctData = mvarScenarioJctDataTotal(Index)
+            Else
+                If Index > 0 And Index <= NumScenarioJcts Then ScenarioJctData = mvarScenarioJctData(Index)
+            End If
+        End Get
+    End Property
+
+    Public ReadOnly Property ScenarioPipeData(ByVal Index As Integer, ByVal Full As Boolean) As String
+        Get
+            ScenarioPipeData = ""
+            If Full Then
+                If Index > 0 And Index <= NumScenarioPipesTotal Then ScenarioPipeData = mvarScenarioPipeDataTotal(Index)
+            Else
+                If Index > 0 And Index <= NumScenarioPipes Then ScenarioPipeData = mvarScenarioPipeData(Index)
+            End If
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' The same data as ScenarioJctData, indexed from 0.
+    ''' </summary>
+    Public ReadOnly Property ScenarioJctListData(ByVal ListIndex As Integer, ByVal Full As Boolean) As String
+        Get
+            ScenarioJctListData = ScenarioJctData(ListIndex + 1, Full)
+        End Get
+    End Property
+
+    Public ReadOnly Property ScenarioPipeListData(ByVal ListIndex As Integer, ByVal Full As Boolean) As String
+        Get
+            ScenarioPipeListData = ScenarioPipeData(ListIndex + 1, Full)
+        End Get
+    End Property
+#End Region
+
+#Region "Methods"
+    ''' <summary>
+    ''' Reads the total junction list at Index (1 to NumScenarioJctsTotal): InfoType 1 gives the
+    ''' tag, 2 the name and 3 the junction type. Anything else gives "".
+    ''' </summary>
+    Public Function GetJctTagAndName(ByVal Index As Integer, ByVal InfoType As Integer) As String
+        GetJctTagAndName = ""
+        If Index < 1 Or Index > NumScenarioJctsTotal Then Exit Function
+        Select Case InfoType
+            Case 1
+                GetJctTagAndName = CStr(mvarScenarioJctTagsTotal(Index))
+            Case 2
+                GetJctTagAndName = mvarScenarioJctNameTotal(Index)
+            Case 3
+                GetJctTagAndName = CStr(mvarScenarioJctTypeTotal(Index))
+        End Select
+    End Function
+
+    ''' <summary>
+    ''' Reads the total pipe list at Index: InfoType 1 gives the tag and 2 the name.
+    ''' </summary>
+    Public Function GetPipeTagAndName(ByVal Index As Integer, ByVal InfoType As Integer) As String
+        GetPipeTagAndName = ""
+        If Index < 1 Or Index > NumScenarioPipesTotal Then Exit Function
+        Select Case InfoType
+            Case 1
+                GetPipeTagAndName = CStr(mvarScenarioPipeTagsTotal(Index))
+            Case 2
+                GetPipeTagAndName = mvarScenarioPipeNameTotal(Index)
+        End Select
+    End Function
+
+    ''' <summary>
+    ''' FindScenarioArrayIndex counted from 0: -1 when the tag is not in the list.
+    ''' </summary>
+    Public Function FindObjIndexInScenarioList(ByVal ObjType As Integer, ByVal ObjTag As Integer, Optional ByVal ArrayType As Integer = 0) As Integer
+        FindObjIndexInScenarioList = FindScenarioArrayIndex(ObjType, ObjTag, ArrayType) - 1
+    End Function
+
+    ''' <summary>
+    ''' Drops every archived result set of this scenario.
+    ''' </summary>
+    Public Sub ClearAllArchives()
+
+        mvarNumArchiveSets = 0
+        mvarNumArchiveJcts = 0
+        mvarNumArchivePipes = 0
+        mvarNumArchiveLegs = 0
+        mvarNumArchiveOptJcts = 0
+        mvarNumArchiveOptPipes = 0
+        mvarNumArchiveCostJcts = 0
+        mvarNumArchiveCostPipes = 0
+        mvarNumArchiveGSCVariables = 0
+        mvarNumArchiveGSCGoals = 0
+
+        Erase mvarJctArchiveData
+        Erase mvarPipeArchiveData
+        Erase mvarGeneralDataArchive
+        Erase mvarSpecialValveChange
+        Erase mvarGenOptDataArchive
+        Erase mvarLegArchiveData
+        Erase mvarTransientMessageArchiveNumber
+        Erase mvarTransientMessageArchive
+        Erase mvarTransientMessageArchiveJctTag
+        Erase mvarTransientJctExtrapolation
+        Erase mvarOptJctArchiveData
+        Erase mvarOptPipeArchiveData
+        Erase mvarCostJctArchiveData
+        Erase mvarCostPipeArchiveData
+        Erase mvarGSCVariableArchiveData
+        Erase mvarGSCGoalArchiveData
+
+    End Sub
+
+    ''' <summary>
+    ''' Makes this scenario's archived results a copy of those of the scenario at ScenarioIndex.
+    ''' </summary>
+    Public Sub CopyArchiveDataFrom(ByVal ScenarioIndex As Integer)
+
+        Dim Source As CScenario
+
+        If ScenarioIndex < 1 Or ScenarioIndex > COMPDATA.ScenarioMgr.NumScenarios Then Exit Sub
+        Source = COMPDATA.ScenarioMgr.Scenario(ScenarioIndex)
+        If Source Is Me Then Exit Sub
+
+        ClearAllArchives()
+        With Source
+            mvarNumArchiveSets = .mvarNumArchiveSets
+            mvarNumArchiveJcts = .mvarNumArchiveJcts
+            mvarNumArchivePipes = .mvarNumArchivePipes
+            mvarNumArchiveLegs = .mvarNumArchiveLegs
+            mvarNumArchiveOptJcts = .mvarNumArchiveOptJcts
+            mvarNumArchiveOptPipes = .mvarNumArchiveOptPipes
+            mvarNumArchiveCostJcts = .mvarNumArchiveCostJcts
+            mvarNumArchiveCostPipes = .mvarNumArchiveCostPipes
+            mvarNumArchiveGSCVariables = .mvarNumArchiveGSCVariables
+            mvarNumArchiveGSCGoals = .mvarNumArchiveGSCGoals
+
+            If Not .mvarJctArchiveData Is Nothing Then mvarJctArchiveData = .mvarJctArchiveData.Clone
+            If Not .mvarPipeArchiveData Is Nothing Then mvarPipeArchiveData = .mvarPipeArchiveData.Clone
+            If Not .mvarGeneralDataArchive Is Nothing Then mvarGeneralDataArchive = .mvarGeneralDataArchive.Clone
+            If Not .mvarSpecialValveChange Is Nothing Then mvarSpecialValveChange = .mvarSpecialValveChange.Clone
+            If Not .mvarGenOptDataArchive Is Nothing Then mvarGenOptDataArchive = .mvarGenOptDataArchive.Clone
+            If Not .mvarLegArchiveData Is Nothing Then mvarLegArchiveData = .mvarLegArchiveData.Clone
+            If Not .mvarTransientMessageArchiveNumber Is Nothing Then mvarTransientMessageArchiveNumber = .mvarTransientMessageArchiveNumber.Clone
+            If Not .mvarTransientMessageArchive Is Nothing Then mvarTransientMessageArchive = .mvarTransientMessageArchive.Clone
+            If Not .mvarTransientMessageArchiveJctTag Is Nothing Then mvarTransientMessageArchiveJctTag = .mvarTransientMessageArchiveJctTag.Clone
+            If Not .mvarTransientJctExtrapolation Is Nothing Then mvarTransientJctExtrapolation = .mvarTransientJctExtrapolation.Clone
+            If Not .mvarOptJctArchiveData Is Nothing Then mvarOptJctArchiveData = .mvarOptJctArchiveData.Clone
+            If Not .mvarOptPipeArchiveData Is Nothing Then mvarOptPipeArchiveData = .mvarOptPipeArchiveData.Clone
+            If Not .mvarCostJctArchiveData Is Nothing Then mvarCostJctArchiveData = .mvarCostJctArchiveData.Clone
+            If Not .mvarCostPipeArchiveData Is Nothing Then mvarCostPipeArchiveData = .mvarCostPipeArchiveData.Clone
+            If Not .mvarGSCVariableArchiveData Is Nothing Then mvarGSCVariableArchiveData = .mvarGSCVariableArchiveData.Clone
+            If Not .mvarGSCGoalArchiveData Is Nothing Then mvarGSCGoalArchiveData = .mvarGSCGoalArchiveData.Clone
+        End With
+
+    End Sub
+
+    ''' <summary>
+    ''' Makes this scenario's own data (junction and pipe changes, the stored settings lines,
+    ''' junction deltas, notes and type) a copy of OtherScenario's. Name is copied only with
+    ''' CopyName; path, parent, output files and archives stay as they are.
+    ''' </summary>
+    Public Sub CopyMeFrom(ByVal OtherScenario As CScenario, ByVal CopyName As Boolean)
+
+        If OtherScenario Is Nothing Or OtherScenario Is Me Then Exit Sub
+
+        With OtherScenario
+            If CopyName Then Name = .Name
+            Notes = .Notes
+            ScenarioTypeFlag = .ScenarioTypeFlag
+            ScenarioCostCalcMode = .ScenarioCostCalcMode
+
+            NumScenarioJcts = .NumScenarioJcts
+            mvarScenarioJctTags = CopyOf(.mvarScenarioJctTags)
+            mvarScenarioJctData = CopyOf(.mvarScenarioJctData)
+            mvarScenarioJctDone = CopyOf(.mvarScenarioJctDone)
+            NumScenarioPipes = .NumScenarioPipes
+            mvarScenarioPipeTags = CopyOf(.mvarScenarioPipeTags)
+            mvarScenarioPipeData = CopyOf(.mvarScenarioPipeData)
+            mvarScenarioPipeDone = CopyOf(.mvarScenarioPipeDone)
+
+            NumScenarioJctsTotal = .NumScenarioJctsTotal
+            mvarScenarioJctTagsTotal = CopyOf(.mvarScenarioJctTagsTotal)
+            mvarScenarioJctNameTotal = CopyOf(.mvarScenarioJctNameTotal)
+            mvarScenarioJctTypeTotal = CopyOf(.mvarScenarioJctTypeTotal)
+            mvarScenarioJctDataTotal = CopyOf(.mvarScenarioJctDataTotal)
+            NumScenarioPipesTotal = .NumScenarioPipesTotal
+            mvarScenarioPipeTagsTotal = CopyOf(.mvarScenarioPipeTagsTotal)
+            mvarScenarioPipeNameTotal = CopyOf(.mvarScenarioPipeNameTotal)
+            mvarScenarioPipeDataTotal = CopyOf(.mvarScenarioPipeDataTotal)
+
+            mvarNumSysPropLines = .mvarNumSysPropLines
+            mvarSysPropDataName = CopyOf(.mvarSysPropDataName)
+            mvarSysPropDataLine = CopyOf(.mvarSysPropDataLine)
+            mvarNumSettingsLines = .mvarNumSettingsLines
+            mvarSettingsDataName = CopyOf(.mvarSettingsDataName)
+            mvarSettingsDataLine = CopyOf(.mvarSettingsDataLine)
+            mvarNumOutputLines = .mvarNumOutputLines
+            mvarOutputDataName = CopyOf(.mvarOutputDataName)
+            mvarOutputDataLine = CopyOf(.mvarOutputDataLine)
+            mvarNumTransientControlLines = .mvarNumTransientControlLines
+            mvarTransientControlDataName = CopyOf(.mvarTransientControlDataName)
+            mvarTransientControlDataLine = CopyOf(.mvarTransientControlDataLine)
+            mvarNumCostSettingsLines = .mvarNumCostSettingsLines
+            mvarCostSettingsDataName = CopyOf(.mvarCostSettingsDataName)
+            mvarCostSettingsDataLine = CopyOf(.mvarCostSettingsDataLine)
+            mvarNumOptCtrlLines = .mvarNumOptCtrlLines
+            mvarOptCtrlDataName = CopyOf(.mvarOptCtrlDataName)
+            mvarOptCtrlDataLine = CopyOf(.mvarOptCtrlDataLine)
+            mvarNumGSCCtrlLines = .mvarNumGSCCtrlLines
+            mvarGSCCtrlDataName = CopyOf(.mvarGSCCtrlDataName)
+            mvarGSCCtrlDataLine = CopyOf(.mvarGSCCtrlDataLine)
+            mvarNumVRLines = .mvarNumVRLines
+            mvarVRDataName = CopyOf(.mvarVRDataName)
+            mvarVRDataLine = CopyOf(.mvarVRDataLine)
+            mvarNumDBConnectionLines = .mvarNumDBConnectionLines
+            mvarDBConnectionName = CopyOf(.mvarDBConnectionName)
+            mvarDBConnectionLine = CopyOf(.mvarDBConnectionLine)
+
+            NumScenarioGroupDataLines = .NumScenarioGroupDataLines
+            mvarScenarioGroupDataLineTitle = CopyOf(.mvarScenarioGroupDataLineTitle)
+            mvarScenarioGroupDataLine = CopyOf(.mvarScenarioGroupDataLine)
+            mvarScenarioGroupDataOperation = CopyOf(.mvarScenarioGroupDataOperation)
+            mvarScenarioGroupDataGroupName = CopyOf(.mvarScenarioGroupDataGroupName)
+            mvarScenarioGroupDataGroupType = CopyOf(.mvarScenarioGroupDataGroupType)
+
+            NumScenarioJctDeltas = .NumScenarioJctDeltas
+            ScenarioJctDeltas = CopyOf(.ScenarioJctDeltas)
+        End With
+
+        ScenarioPipeJctTotalDone = False
+        ScenarioDataSavedFlag = False
+
+    End Sub
+
+    ''' <summary>
+    ''' Builds the full data of every object of this scenario into the total lists (sorted by tag):
+    ''' the parent data the manager holds (ScenarioMgr.NumParentJcts / NumParentPipes) merged with this
+    ''' scenario's own changes, parent objects this scenario deletes left out, objects only this
+    ''' scenario has added as they are. NumJcts and NumPipes return the list lengths. OrigFileAppNum
+    ''' and OrigFileVer give the format of the strings when they are read from an older file.
+    ''' </summary>
+    Public Sub SetFullDataStrings(ByRef NumJcts As Integer, ByRef NumPipes As Integer, ByVal Converting As Boolean, ByVal OrigFileAppNum As appNumbers, ByVal OrigFileVer As Single)
+
+        Dim I, ArrayIndex, ObjTag As Integer
+        Dim ParentData As String = ""
+        Dim Status As String
+        Dim Done() As Boolean
+        Dim Entries As New SortedList(Of Integer, String)
+
+        If EXE_Mode Then On Error Resume Next
+
+        'junctions
+        ReDim Done(NumScenarioJcts)
+        For I = 1 To ScenarioMgr.NumParentJcts
+            ScenarioMgr.GetParentJctInfo(I, ObjTag, ParentData)
+            ArrayIndex = FindScenarioArrayIndex(1, ObjTag, 0)
+            If ArrayIndex > 0 Then
+                Done(ArrayIndex) = True
+                Status = mvarScenarioJctData(ArrayIndex)
+                If Left$(Status, 7) = "DELETED" Then
+                    Status = ""
+                Else
+                    Status = ScenarioMgr.BuildJctScenarioData(1, ParentData, Status, "")
+                End If
+            Else
+                Status = ParentData
+            End If
+            If Len(Status) > 0 And Not Entries.ContainsKey(ObjTag) Then Entries.Add(ObjTag, Status)
+        Next I
+        For I = 1 To NumScenarioJcts
+            If Not Done(I) And Left$(mvarScenarioJctData(I), 7) <> "DELETED" Then
+                If Not Entries.ContainsKey(mvarScenarioJctTags(I)) Then Entries.Add(mvarScenarioJctTags(I), mvarScenarioJctData(I))
+            End If
+        Next I
+
+        NumScenarioJctsTotal = Entries.Count
+        ReDim mvarScenarioJctTagsTotal(NumScenarioJctsTotal)
+        ReDim mvarScenarioJctNameTotal(NumScenarioJctsTotal)
+        ReDim mvarScenarioJctTypeTotal(NumScenarioJctsTotal)
+        ReDim mvarScenarioJctDataTotal(NumScenarioJctsTotal)
+        For I = 1 To NumScenarioJctsTotal
+            Status = Entries.Values(I - 1)
+            mvarScenarioJctTagsTotal(I) = Entries.Keys(I - 1)
+            mvarScenarioJctNameTotal(I) = GetObjName(1, Status)
+            mvarScenarioJctTypeTotal(I) = JctTypeOfData(Status)
+            mvarScenarioJctDataTotal(I) = Status
+        Next I
+
+        'pipes
+        Entries.Clear()
+        ReDim Done(NumScenarioPipes)
+        For I = 1 To ScenarioMgr.NumParentPipes
+            ScenarioMgr.GetParentPipeInfo(I, ObjTag, ParentData)
+            ArrayIndex = FindScenarioArrayIndex(2, ObjTag, 0)
+            If ArrayIndex > 0 Then
+                Done(ArrayIndex) = True
+                Status = mvarScenarioPipeData(ArrayIndex)
+                If Left$(Status, 7) = "DELETED" Then
+                    Status = ""
+                Else
+                    Status = ScenarioMgr.BuildPipeScenarioData(1, ParentData, Status, "", Converting, OrigFileAppNum, OrigFileVer)
+                End If
+            Else
+                Status = ParentData
+            End If
+            If Len(Status) > 0 And Not Entries.ContainsKey(ObjTag) Then Entries.Add(ObjTag, Status)
+        Next I
+        For I = 1 To NumScenarioPipes
+            If Not Done(I) And Left$(mvarScenarioPipeData(I), 7) <> "DELETED" Then
+                If Not Entries.ContainsKey(mvarScenarioPipeTags(I)) Then Entries.Add(mvarScenarioPipeTags(I), mvarScenarioPipeData(I))
+            End If
+        Next I
+
+        NumScenarioPipesTotal = Entries.Count
+        ReDim mvarScenarioPipeTagsTotal(NumScenarioPipesTotal)
+        ReDim mvarScenarioPipeNameTotal(NumScenarioPipesTotal)
+        ReDim mvarScenarioPipeDataTotal(NumScenarioPipesTotal)
+        For I = 1 To NumScenarioPipesTotal
+            Status = Entries.Values(I - 1)
+            mvarScenarioPipeTagsTotal(I) = Entries.Keys(I - 1)
+            mvarScenarioPipeNameTotal(I) = GetObjName(2, Status)
+            mvarScenarioPipeDataTotal(I) = Status
+        Next I
+
+        NumJcts = NumScenarioJctsTotal
+        NumPipes = NumScenarioPipesTotal
+
+    End Sub
+
+    ''' <summary>
+    ''' The junction type: the first field of a junction's full data.
+    ''' </summary>
+    Private Function JctTypeOfData(ByVal DataString As String) As Integer
+        Dim Position As Integer = 1
+        Dim Coding As Integer
+        Dim JctType As Integer
+        GetIntegerData(DataString, Position, 0, JctType, Coding)
+        JctTypeOfData = JctType
+    End Function
+
+    ''' <summary>
+    ''' Rewrites the full data of the total lists in the current format: each string, written by
+    ''' OrigFileAppNum / OrigFileVer, is read into a temporary object and built again.
+    ''' </summary>
+    Public Sub RebuildFullDataStrings(ByVal OrigFileAppNum As appNumbers, ByVal OrigFileVer As Single)
+
+        Dim I As Integer
+        Dim TempJct As CJctCommon
+        Dim TempPipe As CPipe
+
+        If EXE_Mode Then On Error Resume Next
+
+        For I = 1 To NumScenarioJctsTotal
+            TempJct = New CJctCommon
+            TempJct.ThisIsATempObj = True
+            TempJct.SetInteralToJctType(mvarScenarioJctTypeTotal(I), True)
+            TempJct.ParseData(mvarScenarioJctDataTotal(I), False, OrigFileAppNum, OrigFileVer, -1)
+            mvarScenarioJctDataTotal(I) = TempJct.BuildData(False)
+        Next I
+        For I = 1 To NumScenarioPipesTotal
+            TempPipe = New CPipe
+            TempPipe.ThisIsATempObj = True
+            TempPipe.ParseData(mvarScenarioPipeDataTotal(I), OrigFileAppNum, OrigFileVer)
+            mvarScenarioPipeDataTotal(I) = TempPipe.BuildData
+        Next I
+        ScenarioPipeJctTotalDone = True
+
+    End Sub
+
+    ''' <summary>
+    ''' Makes sure the total lists hold this scenario's full data (built once until the manager
+    ''' clears ScenarioPipeJctTotalDone). The manager's parent data is set back to the current
+    ''' scenario's afterwards.
+    ''' </summary>
+    Public Sub UpdatePipeJctTotalLists()
+
+        Dim ScenarioIndex, NumJcts, NumPipes As Integer
+
+        If ScenarioPipeJctTotalDone Then Exit Sub
+        ScenarioIndex = ScenarioMgr.GetScenarioIndex(FullPath)
+        If ScenarioIndex = 0 Then Exit Sub
+
+        ScenarioMgr.BuildParentData(ScenarioIndex, False)
+        SetFullDataStrings(NumJcts, NumPipes, False, appNumbers.appNumberCurrent, 0)
+        ScenarioPipeJctTotalDone = True
+        If ScenarioMgr.CurrentNumber > 0 Then ScenarioMgr.BuildParentData(ScenarioMgr.CurrentNumber, False)
+
+    End Sub
+
+    Private mvarSavedJctTags() As Integer
+    Private mvarSavedJctData() As String
+    Private mvarSavedPipeTags() As Integer
+    Private mvarSavedPipeData() As String
+    Private mvarNumSavedJcts As Integer = -1
+    Private mvarNumSavedPipes As Integer
+
+    ''' <summary>
+    ''' RestoreData False makes this scenario's own junction and pipe data its full data (with all
+    ''' that its ancestors give it), so it can be written, or kept, as a scenario with no parent. Its
+    ''' own data is kept aside unless KeepFullData is set; a following call with RestoreData True
+    ''' puts it back. The manager's parent data is set back to the current scenario's.
+    ''' </summary>
+    Public Sub GetDataToWriteToFile(ByVal RestoreData As Boolean, ByVal KeepFullData As Boolean)
+
+        Dim ScenarioIndex, NumJcts, NumPipes, I As Integer
+
+        If RestoreData Then
+            If mvarNumSavedJcts < 0 Then Exit Sub
+            NumScenarioJcts = mvarNumSavedJcts
+            mvarScenarioJctTags = mvarSavedJctTags
+            mvarScenarioJctData = mvarSavedJctData
+            ReDim mvarScenarioJctDone(NumScenarioJcts)
+            NumScenarioPipes = mvarNumSavedPipes
+            mvarScenarioPipeTags = mvarSavedPipeTags
+            mvarScenarioPipeData = mvarSavedPipeData
+            ReDim mvarScenarioPipeDone(NumScenarioPipes)
+            mvarNumSavedJcts = -1
+            Erase mvarSavedJctTags, mvarSavedJctData, mvarSavedPipeTags, mvarSavedPipeData
+            ScenarioPipeJctTotalDone = False
+            Exit Sub
+        End If
+
+        ScenarioIndex = ScenarioMgr.GetScenarioIndex(FullPath)
+        If ScenarioIndex = 0 Then Exit Sub
+
+        ScenarioMgr.BuildParentData(ScenarioIndex, False)
+        SetFullDataStrings(NumJcts, NumPipes, False, appNumbers.appNumberCurrent, 0)
+
+        If Not KeepFullData Then
+            mvarNumSavedJcts = NumScenarioJcts
+            mvarSavedJctTags = mvarScenarioJctTags
+            mvarSavedJctData = mvarScenarioJctData
+            mvarNumSavedPipes = NumScenarioPipes
+            mvarSavedPipeTags = mvarScenarioPipeTags
+            mvarSavedPipeData = mvarScenarioPipeData
+        End If
+
+        NumScenarioJcts = NumJcts
+        ReDim mvarScenarioJctTags(NumJcts)
+        ReDim mvarScenarioJctData(NumJcts)
+        ReDim mvarScenarioJctDone(NumJcts)
+        For I = 1 To NumJcts
+            mvarScenarioJctTags(I) = mvarScenarioJctTagsTotal(I)
+            mvarScenarioJctData(I) = mvarScenarioJctDataTotal(I)
+        Next I
+        NumScenarioPipes = NumPipes
+        ReDim mvarScenarioPipeTags(NumPipes)
+        ReDim mvarScenarioPipeData(NumPipes)
+        ReDim mvarScenarioPipeDone(NumPipes)
+        For I = 1 To NumPipes
+            mvarScenarioPipeTags(I) = mvarScenarioPipeTagsTotal(I)
+            mvarScenarioPipeData(I) = mvarScenarioPipeDataTotal(I)
+        Next I
+        ScenarioPipeJctTotalDone = True
+
+        If ScenarioMgr.CurrentNumber > 0 Then ScenarioMgr.BuildParentData(ScenarioMgr.CurrentNumber, False)
+
+    End Sub
+
+    ''' <summary>
+    ''' Puts archived result set SetNumber back into the model objects (junctions, pipes, their cost
+    ''' and sizing results, goal seek variables and goals). UnarchiveLegsOnly leaves the objects as
+    ''' they are.
+    ''' </summary>
+    Public Sub UnarchiveData(ByVal SetNumber As Integer, Optional ByVal UnarchiveLegsOnly As Boolean = False)
+
+        Dim k As Integer
+
+        If EXE_Mode Then On Error Resume Next
+        If SetNumber < 1 Or SetNumber > mvarNumArchiveSets Then Exit Sub
+        If UnarchiveLegsOnly Then Exit Sub
+
+        For k = 1 To System.Math.Min(mvarNumArchiveJcts, MaxJctIndex)
+            JctObj(k).UnarchiveOutput(mvarJctArchiveData(k, SetNumber))
+        Next k
+        For k = 1 To System.Math.Min(mvarNumArchivePipes, MaxPipeIndex)
+            PipeObj(k).UnarchiveOutput(mvarPipeArchiveData(k, SetNumber))
+        Next k
+        For k = 1 To System.Math.Min(mvarNumArchiveCostJcts, MaxJctIndex)
+            JctObj(k).UnarchiveCostOutput(mvarCostJctArchiveData(k, SetNumber))
+        Next k
+        For k = 1 To System.Math.Min(mvarNumArchiveCostPipes, MaxPipeIndex)
+            PipeObj(k).UnarchiveCostOutput(mvarCostPipeArchiveData(k, SetNumber))
+        Next k
+        For k = 1 To System.Math.Min(mvarNumArchiveOptPipes, MaxPipeIndex)
+            PipeObj(k).UnarchiveOptimizationOutput(mvarOptPipeArchiveData(k, SetNumber))
+        Next k
+        For k = 1 To System.Math.Min(mvarNumArchiveGSCVariables, GSCManager.NumVariables)
+            GSCManager.VariableObj(k).UnarchiveOutput(mvarGSCVariableArchiveData(k, SetNumber))
+        Next k
+        For k = 1 To System.Math.Min(mvarNumArchiveGSCGoals, GSCManager.NumGoals)
+            GSCManager.GoalObj(k).UnarchiveOutput(mvarGSCGoalArchiveData(k, SetNumber))
+        Next k
+
+    End Sub
+
+    Private Shared Function CopyOf(Of T)(ByVal Source() As T) As T()
+        If Source Is Nothing Then Return Nothing
+        Return CType(Source.Clone, T())
+    End Function
+#End Region
+
+End Class
