@@ -508,7 +508,7 @@ Module AFTAPI
             Dim FluidName As String = EnumToFluidName(Fluid)
 
             'Get actual property data
-            Dim System As New Fluid
+            Dim System As New CFluid
 
             'Get the custom fluid array index
             Dim FluidIndex As Integer

@@ -86,7 +86,7 @@ Partial Module RENVEVIAGraphFunctions
                     ' first pipe. Mass flow needs only a unit factor.
                     ConvertFlowToLb_Sec = Convert_To_CFS(Instruction.FlowUnits) * PipeDensity
                 Case FlowTypeEnum.TYPE_MASSFLOW
-                    ConvertFlowToLb_Sec = Convert_To_lbm_s(Instruction.FlowUnits, -1)
+                    ConvertFlowToLb_Sec = Convert_To_lbm_s(Instruction.FlowUnits)
             End Select
 
             'Get the pressure parameter and convert to feet (use 1 ft since we do not need absolute and the plots are psig)

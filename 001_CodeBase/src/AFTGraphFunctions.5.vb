@@ -171,7 +171,7 @@ Partial Module RENVEVIAGraphFunctions
     CheckPumpCurvesIdentical = True
     For Each SPTag In Instruction.PumpCurveSetByTag.Keys
       Dim JunctionIndex As Integer = JctIndexFromTag(SPTag)
-      If JctObj(JunctionIndex).JPump.PumpType <> PumpTypeEnum.PERFORMANCE_CURVE Or JctObj(JunctionIndex).JPump.CurrentConfig = 0 Then CheckPumpCurvesIdentical = False
+      If JctObj(JunctionIndex).JPump.PumpType <> PumpTypeEnum.PumpTypeCurve Or JctObj(JunctionIndex).JPump.CurrentConfig = 0 Then CheckPumpCurvesIdentical = False
     Next
 
     'Get average flow
@@ -370,13 +370,18 @@ Partial Module RENVEVIAGraphFunctions
     Return PvSSeriesList
   End Function
 
+  ''' <summary>A pump's ControlType: OFF (0) means the pump controls nothing.</summary>
+  Private Enum ControlTypeEnum
+    OFF = 0
+  End Enum
+
   Private Function GetPumpSpeedLocal(ByRef JctIndex As Integer, Optional ByRef ForceActualSpeed As Boolean = False) As Single
 
     ' Use the actual speed when forced or when the pump is controlling. A performance-curve pump
     ' with control off uses its own Speed; every other pump uses 1.
     If ForceActualSpeed Or JctObj(JctIndex).JPump.IsPumpControlling Then
       Return GetPumpSpeed(JctIndex)
-    ElseIf JctObj(JctIndex).JPump.PumpType = PumpTypeEnum.PERFORMANCE_CURVE And JctObj(JctIndex).JPump.ControlType = ControlTypeEnum.OFF Then
+    ElseIf JctObj(JctIndex).JPump.PumpType = PumpTypeEnum.PumpTypeCurve And JctObj(JctIndex).JPump.ControlType = ControlTypeEnum.OFF Then
       Return JctObj(JctIndex).JPump.Speed
     Else
       Return 1

@@ -116,7 +116,7 @@ Partial Module RENVEVIAGraphFunctions
                 Factor = Convert_To_Btu_p_lbm(Units)
 
             Case 10
-                Factor = Convert_from_lbm_s(Units, -1, -1.0F, -1.0F)
+                Factor = Convert_from_lbm_s(Units)
 
             Case 14
                 Factor = Convert_From_Btu_p_lbm_R(Units)
@@ -171,7 +171,7 @@ Partial Module RENVEVIAGraphFunctions
 
             ' A single pump curve is drawn for parallel centrifugal sets, or when exactly one
             ' curve set exists. Everything else is titled as a composite curve.
-            If PumpvSystemGraphInstruction.PumpSysCurveType = RENVEVIAGraphInstruction_PumpvSystem.PumpSystemCurveTypeEnum.CententrifugalParallel OrElse PumpvSystemGraphInstruction.PumpCurveSetByTag.Count = 1 Then
+            If PumpvSystemGraphInstruction.PumpSysCurveType = RENVEVIAGraphInstruction_PumpvSystem.PumpSystemCurveTypeEnum.Parallel OrElse PumpvSystemGraphInstruction.PumpCurveSetByTag.Count = 1 Then
                 'We are dealing with a single Centrifugal Pump and zero or more parallel Centrifugal pumps.
                 'So, we are either drawing the curve for the first pump or the last (if there are parallel centrifugal pumps)
                 Dim PumpJctIndex As Integer = JctIndexFromTag(PumpvSystemGraphInstruction.GetFirstCurveSetPumpTag())
@@ -260,9 +260,9 @@ Partial Module RENVEVIAGraphFunctions
             End If
 
             XAxisTitle = LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, FlowParameterText(PumpvSystemGraphInstruction.FlowType, 0), "", "", "", "", "", "") _
-                    & " (" & GetCustomDisplayUnit(PumpvSystemGraphInstruction.FlowUnits) & ")"
+                    & " (" & GetCustomDisplayUnit(GetUnitFamilyIndexFromUnitName(PumpvSystemGraphInstruction.FlowUnits), PumpvSystemGraphInstruction.FlowUnits) & ")"
             YAxisTitle = LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, PressureParameterText(PumpvSystemGraphInstruction.PressureType, 2, 0, False), "", "", "", "", "", "") _
-                    & " (" & GetCustomDisplayUnit(PumpvSystemGraphInstruction.PressureUnits) & ")"
+                    & " (" & GetCustomDisplayUnit(GetUnitFamilyIndexFromUnitName(PumpvSystemGraphInstruction.PressureUnits), PumpvSystemGraphInstruction.PressureUnits) & ")"
 
         ElseIf Instruction.GraphType = GraphTypeEnum.SlurrySystemCurve Then
             ' Slurry graphs share the pump-versus-system instruction type but read its
@@ -284,9 +284,9 @@ Partial Module RENVEVIAGraphFunctions
             Title = Title & LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, "System Curve", "", "", "", "", "", "")
 
             XAxisTitle = LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, SlurryGraphInstruction.SlurryFlowParamName, "", "", "", "", "", "") _
-                        & " (" & GetCustomDisplayUnit(SlurryGraphInstruction.FlowUnits) & ")"
+                        & " (" & GetCustomDisplayUnit(GetUnitFamilyIndexFromUnitName(SlurryGraphInstruction.FlowUnits), SlurryGraphInstruction.FlowUnits) & ")"
             YAxisTitle = LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, SlurryGraphInstruction.SlurryPressureParamName, "", "", "", "", "", "") _
-                        & " (" & GetCustomDisplayUnit(SlurryGraphInstruction.PressureUnits) & ")"
+                        & " (" & GetCustomDisplayUnit(GetUnitFamilyIndexFromUnitName(SlurryGraphInstruction.PressureUnits), SlurryGraphInstruction.PressureUnits) & ")"
 
         Else
             Dim XAxisParamName As String

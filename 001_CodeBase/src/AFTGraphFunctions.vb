@@ -229,7 +229,7 @@ Partial Module RENVEVIAGraphFunctions
             If instruct.ShowEfficiencyCurves Then
                 ' A second Y title is added only with efficiency curves, in the percent display
                 ' unit.
-                thread_data.YTitles.Add(LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, "Efficiency " + AddParen(GetCustomDisplayUnit("Percent"), False), "", "", "", "", "", ""))
+                thread_data.YTitles.Add(LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, "Efficiency " + AddParen(GetCustomDisplayUnit(GetUnitFamilyIndexFromUnitName("Percent"), "Percent"), False), "", "", "", "", "", ""))
             End If
 
 

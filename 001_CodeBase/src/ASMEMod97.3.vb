@@ -558,6 +558,67 @@ Partial Module ASMEMod97
         Return 13.91883977887 + 0.0010192970039326 * (TLocal - 572.54459862746) ^ 2
 
     End Function
+    ''' <summary>
+    ''' Saturation pressure in MPa from temperature in K, by the IF97 region 4 saturation equation,
+    ''' valid from TMIN to TC. Worked: 300 K gives 0.00353658941 MPa and 500 K gives 2.63889776 MPa.
+    ''' </summary>
+    Private Function GetPsat(ByRef TLocal As Double) As Double
+        Dim n(10) As Double
+        Dim Theta As Double, A As Double, B As Double, C As Double
+        If EXE_Mode Then
+            On Error Resume Next
+        End If
+
+        n(1) = 1167.0521452767
+        n(2) = -724213.16703206
+        n(3) = -17.073846940092
+        n(4) = 12020.82470247
+        n(5) = -3232555.0322333
+        n(6) = 14.91510861353
+        n(7) = -4823.2657361591
+        n(8) = 405113.40542057
+        n(9) = -0.23855557567849
+        n(10) = 650.17534844798
+
+        Theta = TLocal + n(9) / (TLocal - n(10))
+        A = Theta ^ 2 + n(1) * Theta + n(2)
+        B = n(3) * Theta ^ 2 + n(4) * Theta + n(5)
+        C = n(6) * Theta ^ 2 + n(7) * Theta + n(8)
+
+        Return (2 * C / (-B + Sqrt(B ^ 2 - 4 * A * C))) ^ 4
+
+    End Function
+    ''' <summary>
+    ''' Saturation temperature in K from pressure in MPa, the inverse form of the same region 4
+    ''' equation, valid from PMIN to PC. Worked: 0.1 MPa gives 372.755919 K and 10 MPa 584.149488 K.
+    ''' </summary>
+    Private Function GetTsat(ByRef PLocal As Double) As Double
+        Dim n(10) As Double
+        Dim Beta As Double, E As Double, F As Double, G As Double, D As Double
+        If EXE_Mode Then
+            On Error Resume Next
+        End If
+
+        n(1) = 1167.0521452767
+        n(2) = -724213.16703206
+        n(3) = -17.073846940092
+        n(4) = 12020.82470247
+        n(5) = -3232555.0322333
+        n(6) = 14.91510861353
+        n(7) = -4823.2657361591
+        n(8) = 405113.40542057
+        n(9) = -0.23855557567849
+        n(10) = 650.17534844798
+
+        Beta = PLocal ^ 0.25
+        E = Beta ^ 2 + n(3) * Beta + n(6)
+        F = n(1) * Beta ^ 2 + n(4) * Beta + n(7)
+        G = n(2) * Beta ^ 2 + n(5) * Beta + n(8)
+        D = 2 * G / (-F - Sqrt(F ^ 2 - 4 * E * G))
+
+        Return (n(10) + D - Sqrt((n(10) + D) ^ 2 - 4 * (n(9) + n(10) * D))) / 2
+
+    End Function
 #Region "IAPWS-IF97 SUBROUTINE: IterateToGetPsatTsat"
     'XXXX   Rewrote the iterative procedure in terms of the temperature
     '       because this equation set is now based on the temperature

@@ -125,6 +125,151 @@ Partial Module ASMEMod97
         Return n
     End Function
     ''' <summary>
+    ''' Saturated liquid enthalpy in kJ/kg from entropy in kJ/(kg K), by the IF97 h-s boundary
+    ''' equations: h'1(s) up to the entropy of saturated liquid at T1max (3.77828134) and h'3a(s) from
+    ''' there to SC. Both are 1700 times a sum over (s/3.8 - 1.09) and (s/3.8 + 0.366E-4). Worked: s = 1
+    ''' gives 308.5509647 and s = 3.8 gives 1685.025565. The tables are local, so the shared _bw
+    ''' arrays are not touched.
+    ''' </summary>
+    Private Function GetHffromS(ByRef Entropy As Double) As Double
+        Dim i As Integer
+        Dim NumTerms As Integer
+        Dim CapI(27) As Integer
+        Dim CapJ(27) As Integer
+        Dim Ni(27) As Double
+        Dim n As Double = 0
+        If EXE_Mode = True Then On Error Resume Next
+
+        If Entropy <= 3.77828134 Then
+            NumTerms = 27
+            CapI(1) = 0 : CapJ(1) = 14 : Ni(1) = 0.332171191705237
+            CapI(2) = 0 : CapJ(2) = 36 : Ni(2) = 0.000611217706323496
+            CapI(3) = 1 : CapJ(3) = 3 : Ni(3) = -8.82092478906822
+            CapI(4) = 1 : CapJ(4) = 16 : Ni(4) = -0.45562819254325
+            CapI(5) = 2 : CapJ(5) = 0 : Ni(5) = -2.63483840850452E-05
+            CapI(6) = 2 : CapJ(6) = 5 : Ni(6) = -22.3949661148062
+            CapI(7) = 3 : CapJ(7) = 4 : Ni(7) = -4.28398660164013
+            CapI(8) = 3 : CapJ(8) = 36 : Ni(8) = -0.616679338856916
+            CapI(9) = 4 : CapJ(9) = 4 : Ni(9) = -14.682303110404
+            CapI(10) = 4 : CapJ(10) = 16 : Ni(10) = 284.523138727299
+            CapI(11) = 4 : CapJ(11) = 24 : Ni(11) = -113.398503195444
+            CapI(12) = 5 : CapJ(12) = 18 : Ni(12) = 1156.71380760859
+            CapI(13) = 5 : CapJ(13) = 24 : Ni(13) = 395.551267359325
+            CapI(14) = 7 : CapJ(14) = 1 : Ni(14) = -1.54891257229285
+            CapI(15) = 8 : CapJ(15) = 4 : Ni(15) = 19.4486637751291
+            CapI(16) = 12 : CapJ(16) = 2 : Ni(16) = -3.57915139457043
+            CapI(17) = 12 : CapJ(17) = 4 : Ni(17) = -3.35369414148819
+            CapI(18) = 14 : CapJ(18) = 1 : Ni(18) = -0.66442679633246
+            CapI(19) = 14 : CapJ(19) = 22 : Ni(19) = 32332.1885383934
+            CapI(20) = 16 : CapJ(20) = 10 : Ni(20) = 3317.66744667084
+            CapI(21) = 20 : CapJ(21) = 12 : Ni(21) = -22350.1257931087
+            CapI(22) = 20 : CapJ(22) = 28 : Ni(22) = 5739538.75852936
+            CapI(23) = 22 : CapJ(23) = 8 : Ni(23) = 173.226193407919
+            CapI(24) = 24 : CapJ(24) = 3 : Ni(24) = -0.0363968822121321
+            CapI(25) = 28 : CapJ(25) = 0 : Ni(25) = 8.34596332878346E-07
+            CapI(26) = 32 : CapJ(26) = 6 : Ni(26) = 5.03611916682674
+            CapI(27) = 32 : CapJ(27) = 8 : Ni(27) = 65.5444787064505
+        Else
+            NumTerms = 19
+            CapI(1) = 0 : CapJ(1) = 1 : Ni(1) = 0.822673364673336
+            CapI(2) = 0 : CapJ(2) = 4 : Ni(2) = 0.181977213534479
+            CapI(3) = 0 : CapJ(3) = 10 : Ni(3) = -0.0112000260313624
+            CapI(4) = 0 : CapJ(4) = 16 : Ni(4) = -0.000746778287048033
+            CapI(5) = 2 : CapJ(5) = 1 : Ni(5) = -0.179046263257381
+            CapI(6) = 3 : CapJ(6) = 36 : Ni(6) = 0.0424220110836657
+            CapI(7) = 4 : CapJ(7) = 3 : Ni(7) = -0.341355823438768
+            CapI(8) = 4 : CapJ(8) = 16 : Ni(8) = -2.09881740853565
+            CapI(9) = 5 : CapJ(9) = 20 : Ni(9) = -8.22477343323596
+            CapI(10) = 5 : CapJ(10) = 36 : Ni(10) = -4.99684082076008
+            CapI(11) = 6 : CapJ(11) = 4 : Ni(11) = 0.191413958471069
+            CapI(12) = 7 : CapJ(12) = 2 : Ni(12) = 0.0581062241093136
+            CapI(13) = 7 : CapJ(13) = 28 : Ni(13) = -1655.05498701029
+            CapI(14) = 7 : CapJ(14) = 32 : Ni(14) = 1588.70443421201
+            CapI(15) = 10 : CapJ(15) = 14 : Ni(15) = -85.0623535172818
+            CapI(16) = 10 : CapJ(16) = 32 : Ni(16) = -31771.4386511207
+            CapI(17) = 10 : CapJ(17) = 36 : Ni(17) = -94589.0406632871
+            CapI(18) = 32 : CapJ(18) = 0 : Ni(18) = -1.3927384708869E-06
+            CapI(19) = 32 : CapJ(19) = 6 : Ni(19) = 0.63105253224098
+        End If
+        For i = 1 To NumTerms
+            n = n + Ni(i) * ((Entropy / 3.8) - 1.09) ^ CapI(i) * ((Entropy / 3.8) + 0.0000366) ^ CapJ(i)
+        Next i
+        Return 1700 * n
+    End Function
+    ''' <summary>
+    ''' Saturated vapor enthalpy in kJ/kg from entropy in kJ/(kg K), by the IF97 h-s boundary
+    ''' equations: h''2c3b(s) from SC up to 5.85, 2800 times the fourth power of a sum over (s/5.9 -
+    ''' 1.02) and (s/5.9 - 0.726), and h''2ab(s) from 5.85 to the vapor entropy at TMIN (9.155759395),
+    ''' 2800 times the exponential of a sum over (5.21/s - 0.513) and (s/9.2 - 0.524). Worked: s = 5.5
+    ''' gives 2687.693850 and s = 7 gives 2723.729985.
+    ''' </summary>
+    Private Function GetHgfromS(ByRef Entropy As Double) As Double
+        Dim i As Integer
+        Dim CapI(30) As Integer
+        Dim CapJ(30) As Integer
+        Dim Ni(30) As Double
+        Dim n As Double = 0
+        If EXE_Mode = True Then On Error Resume Next
+
+        If Entropy < 5.85 Then
+            CapI(1) = 0 : CapJ(1) = 0 : Ni(1) = 1.04351280732769
+            CapI(2) = 0 : CapJ(2) = 3 : Ni(2) = -2.27807912708513
+            CapI(3) = 0 : CapJ(3) = 4 : Ni(3) = 1.80535256723202
+            CapI(4) = 1 : CapJ(4) = 0 : Ni(4) = 0.420440834792042
+            CapI(5) = 1 : CapJ(5) = 12 : Ni(5) = -105721.24483466
+            CapI(6) = 5 : CapJ(6) = 36 : Ni(6) = 4.36911607493884E+24
+            CapI(7) = 6 : CapJ(7) = 12 : Ni(7) = -328032702839.753
+            CapI(8) = 7 : CapJ(8) = 16 : Ni(8) = -6786867608042700.0
+            CapI(9) = 8 : CapJ(9) = 2 : Ni(9) = 7439.57464645363
+            CapI(10) = 8 : CapJ(10) = 20 : Ni(10) = -3.56896445355761E+19
+            CapI(11) = 12 : CapJ(11) = 32 : Ni(11) = 1.67590585186801E+31
+            CapI(12) = 16 : CapJ(12) = 36 : Ni(12) = -3.55028625419105E+37
+            CapI(13) = 22 : CapJ(13) = 2 : Ni(13) = 396611982166.538
+            CapI(14) = 22 : CapJ(14) = 32 : Ni(14) = -4.14716268484468E+40
+            CapI(15) = 24 : CapJ(15) = 7 : Ni(15) = 3.59080103867382E+18
+            CapI(16) = 36 : CapJ(16) = 20 : Ni(16) = -1.16994334851995E+40
+            For i = 1 To 16
+                n = n + Ni(i) * ((Entropy / 5.9) - 1.02) ^ CapI(i) * ((Entropy / 5.9) - 0.726) ^ CapJ(i)
+            Next i
+            Return 2800 * n ^ 4
+        Else
+            CapI(1) = 1 : CapJ(1) = 8 : Ni(1) = -524.581170928788
+            CapI(2) = 1 : CapJ(2) = 24 : Ni(2) = -9269472.18142218
+            CapI(3) = 2 : CapJ(3) = 4 : Ni(3) = -237.385107491666
+            CapI(4) = 2 : CapJ(4) = 32 : Ni(4) = 21077015581.2776
+            CapI(5) = 4 : CapJ(5) = 1 : Ni(5) = -23.9494562010986
+            CapI(6) = 4 : CapJ(6) = 2 : Ni(6) = 221.802480294197
+            CapI(7) = 7 : CapJ(7) = 7 : Ni(7) = -5104725.33393438
+            CapI(8) = 8 : CapJ(8) = 5 : Ni(8) = 1249813.96109147
+            CapI(9) = 8 : CapJ(9) = 12 : Ni(9) = 2000084369.96201
+            CapI(10) = 10 : CapJ(10) = 1 : Ni(10) = -815.158509791035
+            CapI(11) = 12 : CapJ(11) = 0 : Ni(11) = -157.612685637523
+            CapI(12) = 12 : CapJ(12) = 7 : Ni(12) = -11420042233.2791
+            CapI(13) = 18 : CapJ(13) = 10 : Ni(13) = 6623646807768720.0
+            CapI(14) = 20 : CapJ(14) = 12 : Ni(14) = -2.27622818296144E+18
+            CapI(15) = 24 : CapJ(15) = 32 : Ni(15) = -1.71048081348406E+31
+            CapI(16) = 28 : CapJ(16) = 8 : Ni(16) = 6607887669380910.0
+            CapI(17) = 28 : CapJ(17) = 12 : Ni(17) = 1.66320055886021E+22
+            CapI(18) = 28 : CapJ(18) = 20 : Ni(18) = -2.18003784381501E+29
+            CapI(19) = 28 : CapJ(19) = 22 : Ni(19) = -7.87276140295618E+29
+            CapI(20) = 28 : CapJ(20) = 24 : Ni(20) = 1.51062329700346E+31
+            CapI(21) = 32 : CapJ(21) = 2 : Ni(21) = 7957321.70300541
+            CapI(22) = 32 : CapJ(22) = 7 : Ni(22) = 1319576473553470.0
+            CapI(23) = 32 : CapJ(23) = 12 : Ni(23) = -3.2509706829914E+23
+            CapI(24) = 32 : CapJ(24) = 14 : Ni(24) = -4.18600611419248E+25
+            CapI(25) = 32 : CapJ(25) = 24 : Ni(25) = 2.97478906557467E+34
+            CapI(26) = 36 : CapJ(26) = 10 : Ni(26) = -9.53588761745473E+19
+            CapI(27) = 36 : CapJ(27) = 12 : Ni(27) = 1.66957699620939E+24
+            CapI(28) = 36 : CapJ(28) = 20 : Ni(28) = -1.75407764869978E+32
+            CapI(29) = 36 : CapJ(29) = 22 : Ni(29) = 3.47581490626396E+34
+            CapI(30) = 36 : CapJ(30) = 28 : Ni(30) = -7.10971318427851E+38
+            For i = 1 To 30
+                n = n + Ni(i) * ((5.21 / Entropy) - 0.513) ^ CapI(i) * ((Entropy / 9.2) - 0.524) ^ CapJ(i)
+            Next i
+            Return 2800 * Math.Exp(n)
+        End If
+    End Function
+    ''' <summary>
     ''' Loads the shared density tables for region 3 only, with Property_Renamed 3 or 6 and
     ''' SubRegion 4 or 5. Any other mix leaves the tables from the previous call untouched. ReDim
     ''' without Preserve discards the old contents first.

@@ -251,6 +251,266 @@ Partial Module ASMEMod97
         End If
     End Sub
 
+    ''' <summary>
+    ''' Steam properties by IAPWS-IF97 from two known properties, as FLUID.SteamCalcProp calls it.
+    ''' KnownType1 and KnownType2 are stmcalcPropEnum values: 1 pressure, 2 temperature, 3 enthalpy,
+    ''' 4 density, 5 specific volume, 6 entropy, 8 quality, 9 saturated liquid and 10 saturated vapor
+    ''' (for 9 and 10 the value is not read). Pressure or temperature may come with any other type, and
+    ''' enthalpy with entropy. Each value is in the units its unit string names (converted to the
+    ''' English units by SetStmCalcGuessProp); a blank string means it is in those English units
+    ''' already. For slots 1 to NumResults, ResultModes(i) names the property wanted and Results(i)
+    ''' receives it in the English units of GetASME97ResultsInUserUnits. AllowPhase picks the side of
+    ''' a state given on the saturation line by pressure and temperature: vapor for
+    ''' allowphaseVaporOnly, liquid otherwise. ErrNum comes back 0 on success and otherwise holds the
+    ''' module's error code (9100 and on), with Results left as they were.
+    ''' </summary>
+    Public Sub CalcASME97Props(ByRef KnownType1 As Integer, ByRef KnownValue1 As Double, ByRef KnownUnits1 As String, _
+                               ByRef KnownType2 As Integer, ByRef KnownValue2 As Double, ByRef KnownUnits2 As String, _
+                               ByRef NumResults As Integer, ByRef ResultModes() As Integer, ByRef Results() As Double, _
+                               ByRef AllowPhase As RKF.allowphaseEnum, ByRef ErrNum As Integer)
+
+        Dim Type1 As Integer, Value1 As Double
+        Dim Type2 As Integer, Value2 As Double
+        Dim TempType As Integer, TempValue As Double
+        Dim Region As Integer, stateSaturation As Integer
+        Dim Pasme As Double, Tasme As Double, Dasme As Double, Qual As Double
+        Dim DLiq As Double, DVap As Double, PScratch As Double, TScratch As Double
+        Dim SatLow As Double, SatHigh As Double, Val1 As Double, Val2 As Double
+        Dim PropVal As Double
+        Dim Index As Integer
+
+        If GlobalMod.EXE_Mode Then On Error Resume Next
+
+        ErrorFlag = False
+        ErrorNumber = 0
+        Dasme = 1.0#
+        Qual = 0.0#
+        stateSaturation = 0
+
+        '   Known values in ASME units (MPa, K, kJ/kg, kg/m3, m3/kg, kJ/(kg K)): to the English units
+        '   first, then by the inverse of the factor GetASME97ResultsInUserUnits applies to results
+        Type1 = KnownType1
+        Value1 = KnownValue1
+        If Len(Trim(KnownUnits1)) > 0 Then Value1 = SetStmCalcGuessProp(Type1, Value1, KnownUnits1)
+        Value1 = Value1 / GetASME97ResultsInUserUnits(1.0!, Type1)
+        Type2 = KnownType2
+        Value2 = KnownValue2
+        If Len(Trim(KnownUnits2)) > 0 Then Value2 = SetStmCalcGuessProp(Type2, Value2, KnownUnits2)
+        Value2 = Value2 / GetASME97ResultsInUserUnits(1.0!, Type2)
+
+        '   Pressure, then temperature, leads; of enthalpy and entropy, enthalpy leads
+        If (Type2 = 1 And Type1 <> 1) Or (Type2 = 2 And Type1 <> 1 And Type1 <> 2) Or (Type1 = 6 And Type2 = 3) Then
+            TempType = Type1 : TempValue = Value1
+            Type1 = Type2 : Value1 = Value2
+            Type2 = TempType : Value2 = TempValue
+        End If
+
+        '   Enthalpy and entropy give the pressure by the backward equations of their region, and the
+        '   state is then found from pressure and enthalpy
+        If Type1 = 3 And Type2 = 6 Then
+            Region = GetRegion97_HandS(Value1, Value2)
+            If ErrorFlag Or Region = 0 Then
+                If ErrorNumber = 0 Then ErrorNumber = 9400
+                ErrNum = ErrorNumber
+                Exit Sub
+            End If
+            TempValue = Value1
+            Value1 = GetPasmeFromBackwardEquations(Value1, Value2, Region)
+            Type1 = 1
+            Type2 = 3
+            Value2 = TempValue
+        End If
+
+        Select Case Type1
+            Case 1
+                Pasme = Value1
+                Select Case Type2
+                    Case 8, 9, 10
+                        If Pasme < PMIN Or Pasme > PC Then ErrorNumber = 9100
+                        Region = 4
+                        Tasme = GetTsat(Pasme)
+                    Case 2, 3, 4, 5, 6
+                        Region = GetRegion97_Pressure(Pasme, Type2, Value2)
+                        If Type2 = 2 Then
+                            Tasme = Value2
+                        ElseIf Region = 4 Then
+                            Tasme = GetTsat(Pasme)
+                        End If
+                    Case Else
+                        ErrorNumber = 9400
+                End Select
+            Case 2
+                Tasme = Value1
+                Select Case Type2
+                    Case 8, 9, 10
+                        If Tasme < TMIN Or Tasme > TC Then ErrorNumber = 9110
+                        Region = 4
+                        Pasme = GetPsat(Tasme)
+                    Case 3, 4, 5, 6
+                        Region = GetRegion97_Temperature(Tasme, Type2, Value2)
+                        If Region = 4 Then Pasme = GetPsat(Tasme)
+                    Case Else
+                        ErrorNumber = 9400
+                End Select
+            Case Else
+                ErrorNumber = 9400
+        End Select
+        If ErrorNumber = 0 And Region = 0 Then ErrorNumber = 9400
+        If ErrorNumber > 0 Then
+            ErrNum = ErrorNumber
+            Exit Sub
+        End If
+
+        Select Case Region
+            Case 4
+                '   Saturation densities, needed where the liquid side is region 3 (above T1max).
+                '   The scratch pair keeps the saturation temperature and pressure as found above.
+                If Tasme >= T1max Then
+                    IterateToGetPsatTsat(1, Pasme, 0, 4, PScratch, TScratch, DLiq, 1)
+                    IterateToGetPsatTsat(1, Pasme, 1, 4, PScratch, TScratch, DVap, 1)
+                Else
+                    DLiq = GetASME97PropertyResults(4, 0, 4, Pasme, Tasme, Dasme, 0)
+                    DVap = GetASME97PropertyResults(4, 1, 4, Pasme, Tasme, Dasme, 1)
+                End If
+
+                Select Case Type2
+                    Case 2, 9
+                        '   On the saturation line by pressure and temperature the phase asked for
+                        '   decides the side
+                        If Type2 = 2 And AllowPhase = RKF.allowphaseEnum.allowphaseVaporOnly Then
+                            stateSaturation = 1
+                            Qual = 1.0#
+                        Else
+                            stateSaturation = 0
+                            Qual = 0.0#
+                        End If
+                    Case 10
+                        stateSaturation = 1
+                        Qual = 1.0#
+                    Case 8
+                        stateSaturation = 2
+                        Qual = Value2
+                    Case 3, 6
+                        SatLow = GetASME97PropertyResults(Type2, 0, 4, Pasme, Tasme, DLiq, 0)
+                        SatHigh = GetASME97PropertyResults(Type2, 1, 4, Pasme, Tasme, DVap, 1)
+                        stateSaturation = 2
+                        Qual = (Value2 - SatLow) / (SatHigh - SatLow)
+                    Case 4, 5
+                        '   Quality is linear in specific volume, so a density is taken as its inverse
+                        If Type2 = 4 Then Value2 = 1 / Value2
+                        SatLow = GetASME97PropertyResults(5, 0, 4, Pasme, Tasme, DLiq, 0)
+                        SatHigh = GetASME97PropertyResults(5, 1, 4, Pasme, Tasme, DVap, 1)
+                        stateSaturation = 2
+                        Qual = (Value2 - SatLow) / (SatHigh - SatLow)
+                End Select
+
+                If stateSaturation = 1 Then
+                    Dasme = DVap
+                Else
+                    Dasme = DLiq
+                End If
+
+            Case 3
+                Select Case Type2
+                    Case 2
+                        Dasme = InitialDensityGuessPT_Region3(Pasme, Tasme)
+                        IterateToGetDasme(1, Pasme, 0, 3, Pasme, Tasme, Dasme)
+                    Case 4, 5
+                        If Type2 = 4 Then Dasme = Value2 Else Dasme = 1 / Value2
+                        If Type1 = 1 Then
+                            '   Temperature that gives the pressure at this density, from the middle of
+                            '   the region 3 band at this pressure
+                            Tasme = 0.5 * (T1max + GetT23Boundary(Pasme))
+                            IterateToGetTamse(1, Pasme, 0, 3, Pasme, Tasme, Dasme)
+                        End If
+                    Case 3, 6
+                        If Type1 = 1 Then
+                            '   Temperature and density from the region 3 backward equations
+                            Tasme = GetTasmeFromBackwardEquations(Pasme, Type2, Value2, Region)
+                            Dasme = GetDasmeFromBackwardEquations(Pasme, Type2, Value2, Region)
+                        Else
+                            Dasme = DStar3
+                            IterateToGetDasme(Type2, Value2, 0, 3, Pasme, Tasme, Dasme)
+                        End If
+                End Select
+                '   In region 3 the pressure follows from temperature and density
+                If Type1 = 2 Then Pasme = GetASME97PropertyResults(1, 0, 3, Pasme, Tasme, Dasme, 0)
+
+            Case 1, 2, 5
+                If Type1 = 1 And Type2 <> 2 Then
+                    '   Temperature at this pressure: the backward equations start enthalpy and
+                    '   entropy in regions 1 and 2, a point inside the region starts the rest
+                    If (Type2 = 3 Or Type2 = 6) And Region <> 5 Then
+                        Tasme = GetTasmeFromBackwardEquations(Pasme, Type2, Value2, Region)
+                    ElseIf Region = 1 Then
+                        Tasme = 0.5 * (TMIN + T1max)
+                    ElseIf Region = 2 Then
+                        Tasme = 0.5 * (T1max + TMAX)
+                    Else
+                        Tasme = 0.5 * (TMAX + T5max)
+                    End If
+                    IterateToGetTamse(Type2, Value2, 0, Region, Pasme, Tasme, Dasme)
+                ElseIf Type1 = 2 Then
+                    '   Pressure at this temperature, by Newton steps with the slope from a 0.5% step,
+                    '   until the given property matches to 1E-6 as IterateToGetTamse does
+                    If Region = 1 Then
+                        Pasme = 0.5 * PMAX
+                    ElseIf Region = 2 And Tasme < TC Then
+                        Pasme = 0.5 * GetPsat(Tasme)
+                    Else
+                        Pasme = 0.5 * P5max
+                    End If
+                    For Index = 1 To 100
+                        Val1 = GetASME97PropertyResults(Type2, 0, Region, Pasme, Tasme, Dasme, 0)
+                        If Math.Abs(Val1 - Value2) <= 0.000001 * Math.Abs(Value2) Then Exit For
+                        PScratch = Pasme * 1.005
+                        Val2 = GetASME97PropertyResults(Type2, 0, Region, PScratch, Tasme, Dasme, 0)
+                        If Val2 <> Val1 Then
+                            Pasme = Pasme + (Value2 - Val1) * (PScratch - Pasme) / (Val2 - Val1)
+                        Else
+                            Pasme = Pasme * 1.01
+                        End If
+                        If Pasme < PMIN Then Pasme = PMIN
+                        If Pasme > PMAX Then Pasme = PMAX
+                    Next
+                End If
+                stateSaturation = 0
+                If Region = 2 Or Region = 5 Then Qual = 1.0#
+                '   The density, which GetBulkModulus reads from Dasme
+                Dasme = GetASME97PropertyResults(4, 0, Region, Pasme, Tasme, Dasme, Qual)
+
+        End Select
+        If ErrorNumber > 0 Then
+            ErrNum = ErrorNumber
+            Exit Sub
+        End If
+
+        '   Results in the English units
+        For Index = 1 To NumResults
+            Select Case ResultModes(Index)
+                Case 4, 5
+                    If Region = 4 And stateSaturation = 2 Then
+                        '   A two-phase mix: specific volume is the quality blend of the two sides
+                        SatLow = GetASME97PropertyResults(5, 0, 4, Pasme, Tasme, DLiq, 0)
+                        SatHigh = GetASME97PropertyResults(5, 1, 4, Pasme, Tasme, DVap, 1)
+                        PropVal = SatLow + Qual * (SatHigh - SatLow)
+                        If ResultModes(Index) = 4 Then PropVal = 1 / PropVal
+                    Else
+                        PropVal = GetASME97PropertyResults(ResultModes(Index), stateSaturation, Region, Pasme, Tasme, Dasme, Qual)
+                    End If
+                    Results(Index) = GetASME97ResultsInUserUnits(CSng(PropVal), ResultModes(Index))
+                Case 18
+                    '   Bulk modulus is a pressure, in MPa
+                    PropVal = GetBulkModulus(stateSaturation, Region, Pasme, Tasme, Dasme, Qual)
+                    Results(Index) = GetASME97ResultsInUserUnits(CSng(PropVal), 1)
+                Case Else
+                    PropVal = GetASME97PropertyResults(ResultModes(Index), stateSaturation, Region, Pasme, Tasme, Dasme, Qual)
+                    Results(Index) = GetASME97ResultsInUserUnits(CSng(PropVal), ResultModes(Index))
+            End Select
+        Next
+
+        ErrNum = ErrorNumber
+    End Sub
     Private Function GetGamma(ByRef CurrentRegion As Integer, ByRef PiVal As Double, ByRef TauVal As Double) As Double
         '   Calculations of this fucntion are also available in the IAPWS document on the basic
         '   equations.
@@ -952,4 +1212,201 @@ Partial Module ASMEMod97
 
         End Select
     End Function
+    ''' <summary>
+    ''' Loads the shared tables CapI, CapJ and SmallN (and CapJIdeal and SmallNIdeal for the ideal-gas
+    ''' part of regions 2 and 5) with the IAPWS-IF97 basic-equation coefficients of one region, indexed
+    ''' from 1 as the GetGamma* and GetPhi* sums read them. In region 3 term 1 is the n1 of the
+    ''' ln(DeltaVal) term. A region already loaded is kept, and any region other than 1, 2, 3 or 5
+    ''' leaves the tables as they are. Each region has one set, so SubRegion is not read.
+    ''' </summary>
+    Private Sub SetRegionInterpValues(ByRef CurrentRegion As Integer, Optional ByRef SubRegion As Integer = 0)
+        If EXE_Mode Then On Error Resume Next
+
+        If CurrentRegion = CurrentInterpValRegion Then Exit Sub
+
+        Select Case CurrentRegion
+            Case 1
+                '   Region 1 Gibbs free energy, 34 terms, no ideal-gas part
+                NumInterpValues = 34
+                NumInterpValuesIdeal = 0
+                ReDim CapI(NumInterpValues)
+                ReDim CapJ(NumInterpValues)
+                ReDim SmallN(NumInterpValues)
+                ReDim CapJIdeal(0)
+                ReDim SmallNIdeal(0)
+                CapI(1) = 0 : CapJ(1) = -2 : SmallN(1) = 0.14632971213167
+                CapI(2) = 0 : CapJ(2) = -1 : SmallN(2) = -0.84548187169114
+                CapI(3) = 0 : CapJ(3) = 0 : SmallN(3) = -3.756360367204
+                CapI(4) = 0 : CapJ(4) = 1 : SmallN(4) = 3.3855169168385
+                CapI(5) = 0 : CapJ(5) = 2 : SmallN(5) = -0.95791963387872
+                CapI(6) = 0 : CapJ(6) = 3 : SmallN(6) = 0.15772038513228
+                CapI(7) = 0 : CapJ(7) = 4 : SmallN(7) = -0.016616417199501
+                CapI(8) = 0 : CapJ(8) = 5 : SmallN(8) = 0.00081214629983568
+                CapI(9) = 1 : CapJ(9) = -9 : SmallN(9) = 0.00028319080123804
+                CapI(10) = 1 : CapJ(10) = -7 : SmallN(10) = -0.00060706301565874
+                CapI(11) = 1 : CapJ(11) = -1 : SmallN(11) = -0.018990068218419
+                CapI(12) = 1 : CapJ(12) = 0 : SmallN(12) = -0.032529748770505
+                CapI(13) = 1 : CapJ(13) = 1 : SmallN(13) = -0.021841717175414
+                CapI(14) = 1 : CapJ(14) = 3 : SmallN(14) = -5.283835796993E-05
+                CapI(15) = 2 : CapJ(15) = -3 : SmallN(15) = -0.00047184321073267
+                CapI(16) = 2 : CapJ(16) = 0 : SmallN(16) = -0.00030001780793026
+                CapI(17) = 2 : CapJ(17) = 1 : SmallN(17) = 4.7661393906987E-05
+                CapI(18) = 2 : CapJ(18) = 3 : SmallN(18) = -4.4141845330846E-06
+                CapI(19) = 2 : CapJ(19) = 17 : SmallN(19) = -7.2694996297594E-16
+                CapI(20) = 3 : CapJ(20) = -4 : SmallN(20) = -3.1679644845054E-05
+                CapI(21) = 3 : CapJ(21) = 0 : SmallN(21) = -2.8270797985312E-06
+                CapI(22) = 3 : CapJ(22) = 6 : SmallN(22) = -8.5205128120103E-10
+                CapI(23) = 4 : CapJ(23) = -5 : SmallN(23) = -2.2425281908E-06
+                CapI(24) = 4 : CapJ(24) = -2 : SmallN(24) = -6.5171222895601E-07
+                CapI(25) = 4 : CapJ(25) = 10 : SmallN(25) = -1.4341729937924E-13
+                CapI(26) = 5 : CapJ(26) = -8 : SmallN(26) = -4.0516996860117E-07
+                CapI(27) = 8 : CapJ(27) = -11 : SmallN(27) = -1.2734301741641E-09
+                CapI(28) = 8 : CapJ(28) = -6 : SmallN(28) = -1.7424871230634E-10
+                CapI(29) = 21 : CapJ(29) = -29 : SmallN(29) = -6.8762131295531E-19
+                CapI(30) = 23 : CapJ(30) = -31 : SmallN(30) = 1.4478307828521E-20
+                CapI(31) = 29 : CapJ(31) = -38 : SmallN(31) = 2.6335781662795E-23
+                CapI(32) = 30 : CapJ(32) = -39 : SmallN(32) = -1.1947622640071E-23
+                CapI(33) = 31 : CapJ(33) = -40 : SmallN(33) = 1.8228094581404E-24
+                CapI(34) = 32 : CapJ(34) = -41 : SmallN(34) = -9.3537087292458E-26
+
+            Case 2
+                '   Region 2 ideal-gas part, 9 terms, and residual part, 43 terms
+                NumInterpValues = 43
+                NumInterpValuesIdeal = 9
+                ReDim CapI(NumInterpValues)
+                ReDim CapJ(NumInterpValues)
+                ReDim SmallN(NumInterpValues)
+                ReDim CapJIdeal(NumInterpValuesIdeal)
+                ReDim SmallNIdeal(NumInterpValuesIdeal)
+                CapJIdeal(1) = 0 : SmallNIdeal(1) = -9.6927686500217
+                CapJIdeal(2) = 1 : SmallNIdeal(2) = 10.086655968018
+                CapJIdeal(3) = -5 : SmallNIdeal(3) = -0.005608791128302
+                CapJIdeal(4) = -4 : SmallNIdeal(4) = 0.071452738081455
+                CapJIdeal(5) = -3 : SmallNIdeal(5) = -0.40710498223928
+                CapJIdeal(6) = -2 : SmallNIdeal(6) = 1.4240819171444
+                CapJIdeal(7) = -1 : SmallNIdeal(7) = -4.383951131945
+                CapJIdeal(8) = 2 : SmallNIdeal(8) = -0.28408632460772
+                CapJIdeal(9) = 3 : SmallNIdeal(9) = 0.021268463753307
+                CapI(1) = 1 : CapJ(1) = 0 : SmallN(1) = -0.0017731742473213
+                CapI(2) = 1 : CapJ(2) = 1 : SmallN(2) = -0.017834862292358
+                CapI(3) = 1 : CapJ(3) = 2 : SmallN(3) = -0.045996013696365
+                CapI(4) = 1 : CapJ(4) = 3 : SmallN(4) = -0.057581259083432
+                CapI(5) = 1 : CapJ(5) = 6 : SmallN(5) = -0.05032527872793
+                CapI(6) = 2 : CapJ(6) = 1 : SmallN(6) = -3.3032641670203E-05
+                CapI(7) = 2 : CapJ(7) = 2 : SmallN(7) = -0.00018948987516315
+                CapI(8) = 2 : CapJ(8) = 4 : SmallN(8) = -0.0039392777243355
+                CapI(9) = 2 : CapJ(9) = 7 : SmallN(9) = -0.043797295650573
+                CapI(10) = 2 : CapJ(10) = 36 : SmallN(10) = -2.6674547914087E-05
+                CapI(11) = 3 : CapJ(11) = 0 : SmallN(11) = 2.0481737692309E-08
+                CapI(12) = 3 : CapJ(12) = 1 : SmallN(12) = 4.3870667284435E-07
+                CapI(13) = 3 : CapJ(13) = 3 : SmallN(13) = -3.227767723857E-05
+                CapI(14) = 3 : CapJ(14) = 6 : SmallN(14) = -0.0015033924542148
+                CapI(15) = 3 : CapJ(15) = 35 : SmallN(15) = -0.040668253562649
+                CapI(16) = 4 : CapJ(16) = 1 : SmallN(16) = -7.8847309559367E-10
+                CapI(17) = 4 : CapJ(17) = 2 : SmallN(17) = 1.2790717852285E-08
+                CapI(18) = 4 : CapJ(18) = 3 : SmallN(18) = 4.8225372718507E-07
+                CapI(19) = 5 : CapJ(19) = 7 : SmallN(19) = 2.2922076337661E-06
+                CapI(20) = 6 : CapJ(20) = 3 : SmallN(20) = -1.6714766451061E-11
+                CapI(21) = 6 : CapJ(21) = 16 : SmallN(21) = -0.0021171472321355
+                CapI(22) = 6 : CapJ(22) = 35 : SmallN(22) = -23.895741934104
+                CapI(23) = 7 : CapJ(23) = 0 : SmallN(23) = -5.905956432427E-18
+                CapI(24) = 7 : CapJ(24) = 11 : SmallN(24) = -1.2621808899101E-06
+                CapI(25) = 7 : CapJ(25) = 25 : SmallN(25) = -0.038946842435739
+                CapI(26) = 8 : CapJ(26) = 8 : SmallN(26) = 1.1256211360459E-11
+                CapI(27) = 8 : CapJ(27) = 36 : SmallN(27) = -8.2311340897998
+                CapI(28) = 9 : CapJ(28) = 13 : SmallN(28) = 1.9809712802088E-08
+                CapI(29) = 10 : CapJ(29) = 4 : SmallN(29) = 1.0406965210174E-19
+                CapI(30) = 10 : CapJ(30) = 10 : SmallN(30) = -1.0234747095929E-13
+                CapI(31) = 10 : CapJ(31) = 14 : SmallN(31) = -1.0018179379511E-09
+                CapI(32) = 16 : CapJ(32) = 29 : SmallN(32) = -8.0882908646985E-11
+                CapI(33) = 16 : CapJ(33) = 50 : SmallN(33) = 0.10693031879409
+                CapI(34) = 18 : CapJ(34) = 57 : SmallN(34) = -0.33662250574171
+                CapI(35) = 20 : CapJ(35) = 20 : SmallN(35) = 8.9185845355421E-25
+                CapI(36) = 20 : CapJ(36) = 35 : SmallN(36) = 3.0629316876232E-13
+                CapI(37) = 20 : CapJ(37) = 48 : SmallN(37) = -4.2002467698208E-06
+                CapI(38) = 21 : CapJ(38) = 21 : SmallN(38) = -5.9056029685639E-26
+                CapI(39) = 22 : CapJ(39) = 53 : SmallN(39) = 3.7826947613457E-06
+                CapI(40) = 23 : CapJ(40) = 39 : SmallN(40) = -1.2768608934681E-15
+                CapI(41) = 24 : CapJ(41) = 26 : SmallN(41) = 7.3087610595061E-29
+                CapI(42) = 24 : CapJ(42) = 40 : SmallN(42) = 5.5414715350778E-17
+                CapI(43) = 24 : CapJ(43) = 58 : SmallN(43) = -9.436970724121E-07
+
+            Case 3
+                '   Region 3 Helmholtz free energy, 40 terms; term 1 multiplies ln(DeltaVal)
+                NumInterpValues = 40
+                NumInterpValuesIdeal = 0
+                ReDim CapI(NumInterpValues)
+                ReDim CapJ(NumInterpValues)
+                ReDim SmallN(NumInterpValues)
+                ReDim CapJIdeal(0)
+                ReDim SmallNIdeal(0)
+                CapI(1) = 0 : CapJ(1) = 0 : SmallN(1) = 1.0658070028513
+                CapI(2) = 0 : CapJ(2) = 0 : SmallN(2) = -15.732845290239
+                CapI(3) = 0 : CapJ(3) = 1 : SmallN(3) = 20.944396974307
+                CapI(4) = 0 : CapJ(4) = 2 : SmallN(4) = -7.6867707878716
+                CapI(5) = 0 : CapJ(5) = 7 : SmallN(5) = 2.6185947787954
+                CapI(6) = 0 : CapJ(6) = 10 : SmallN(6) = -2.808078114862
+                CapI(7) = 0 : CapJ(7) = 12 : SmallN(7) = 1.2053369696517
+                CapI(8) = 0 : CapJ(8) = 23 : SmallN(8) = -0.0084566812812502
+                CapI(9) = 1 : CapJ(9) = 2 : SmallN(9) = -1.2654315477714
+                CapI(10) = 1 : CapJ(10) = 6 : SmallN(10) = -1.1524407806681
+                CapI(11) = 1 : CapJ(11) = 15 : SmallN(11) = 0.88521043984318
+                CapI(12) = 1 : CapJ(12) = 17 : SmallN(12) = -0.64207765181607
+                CapI(13) = 2 : CapJ(13) = 0 : SmallN(13) = 0.38493460186671
+                CapI(14) = 2 : CapJ(14) = 2 : SmallN(14) = -0.85214708824206
+                CapI(15) = 2 : CapJ(15) = 6 : SmallN(15) = 4.8972281541877
+                CapI(16) = 2 : CapJ(16) = 7 : SmallN(16) = -3.0502617256965
+                CapI(17) = 2 : CapJ(17) = 22 : SmallN(17) = 0.039420536879154
+                CapI(18) = 2 : CapJ(18) = 26 : SmallN(18) = 0.12558408424308
+                CapI(19) = 3 : CapJ(19) = 0 : SmallN(19) = -0.2799932969871
+                CapI(20) = 3 : CapJ(20) = 2 : SmallN(20) = 1.389979956946
+                CapI(21) = 3 : CapJ(21) = 4 : SmallN(21) = -2.018991502357
+                CapI(22) = 3 : CapJ(22) = 16 : SmallN(22) = -0.0082147637173963
+                CapI(23) = 3 : CapJ(23) = 26 : SmallN(23) = -0.47596035734923
+                CapI(24) = 4 : CapJ(24) = 0 : SmallN(24) = 0.0439840744735
+                CapI(25) = 4 : CapJ(25) = 2 : SmallN(25) = -0.44476435428739
+                CapI(26) = 4 : CapJ(26) = 4 : SmallN(26) = 0.90572070719733
+                CapI(27) = 4 : CapJ(27) = 26 : SmallN(27) = 0.70522450087967
+                CapI(28) = 5 : CapJ(28) = 1 : SmallN(28) = 0.10770512626332
+                CapI(29) = 5 : CapJ(29) = 3 : SmallN(29) = -0.32913623258954
+                CapI(30) = 5 : CapJ(30) = 26 : SmallN(30) = -0.50871062041158
+                CapI(31) = 6 : CapJ(31) = 0 : SmallN(31) = -0.022175400873096
+                CapI(32) = 6 : CapJ(32) = 2 : SmallN(32) = 0.094260751665092
+                CapI(33) = 6 : CapJ(33) = 26 : SmallN(33) = 0.16436278447961
+                CapI(34) = 7 : CapJ(34) = 2 : SmallN(34) = -0.013503372241348
+                CapI(35) = 8 : CapJ(35) = 26 : SmallN(35) = -0.014834345352472
+                CapI(36) = 9 : CapJ(36) = 2 : SmallN(36) = 0.00057922953628084
+                CapI(37) = 9 : CapJ(37) = 26 : SmallN(37) = 0.0032308904703711
+                CapI(38) = 10 : CapJ(38) = 0 : SmallN(38) = 8.0964802996215E-05
+                CapI(39) = 10 : CapJ(39) = 1 : SmallN(39) = -0.00016557679795037
+                CapI(40) = 11 : CapJ(40) = 26 : SmallN(40) = -4.4923899061815E-05
+
+            Case 5
+                '   Region 5 ideal-gas part, 6 terms, and residual part, 6 terms
+                NumInterpValues = 6
+                NumInterpValuesIdeal = 6
+                ReDim CapI(NumInterpValues)
+                ReDim CapJ(NumInterpValues)
+                ReDim SmallN(NumInterpValues)
+                ReDim CapJIdeal(NumInterpValuesIdeal)
+                ReDim SmallNIdeal(NumInterpValuesIdeal)
+                CapJIdeal(1) = 0 : SmallNIdeal(1) = -13.179983674201
+                CapJIdeal(2) = 1 : SmallNIdeal(2) = 6.8540841634434
+                CapJIdeal(3) = -3 : SmallNIdeal(3) = -0.024805148933466
+                CapJIdeal(4) = -2 : SmallNIdeal(4) = 0.36901534980333
+                CapJIdeal(5) = -1 : SmallNIdeal(5) = -3.1161318213925
+                CapJIdeal(6) = 2 : SmallNIdeal(6) = -0.32961626538917
+                CapI(1) = 1 : CapJ(1) = 1 : SmallN(1) = 0.0015736404855259
+                CapI(2) = 1 : CapJ(2) = 2 : SmallN(2) = 0.00090153761673944
+                CapI(3) = 1 : CapJ(3) = 3 : SmallN(3) = -0.0050270077677648
+                CapI(4) = 2 : CapJ(4) = 3 : SmallN(4) = 2.2440037409485E-06
+                CapI(5) = 2 : CapJ(5) = 9 : SmallN(5) = -4.1163275453471E-06
+                CapI(6) = 3 : CapJ(6) = 7 : SmallN(6) = 3.7919454822955E-08
+
+            Case Else
+                Exit Sub
+        End Select
+
+        CurrentInterpValRegion = CurrentRegion
+    End Sub
 End Module

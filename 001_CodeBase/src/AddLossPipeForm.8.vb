@@ -53,7 +53,7 @@ Partial Friend Class AddLossPipeForm
                                         .TextMatrix(Row, 1) = ToSTR(AddLossCount)
                                         If COMPDATA.AddLossMgr.AddLossItem(AddLossItemID).IsDynamicK Then
                                             'flow dependent k call
-                                            .TextMatrix(Row, 2) = GetSpecialOutputText(GetSpecialOutputFlags(CType(3, AFT.Constants_OMP.nAFTCoeffType), False))
+                                            .TextMatrix(Row, 2) = GetSpecialOutputText(GetSpecialOutputFlags(3, False))
                                             ' The flow dependent marker is text, not a number. The
                                             ' cell data is set to 0 and nothing is added to the
                                             ' category total, so such items add nothing to the
@@ -104,7 +104,7 @@ Partial Friend Class AddLossPipeForm
                                         .TextMatrix(Row, 1) = ToSTR(AddLossCount)
                                         If COMPDATA.AddLossMgr.AddLossItem(AddLossItemID).IsDynamicK Then
                                             'flow dependent k call
-                                            .TextMatrix(Row, 2) = GetSpecialOutputText(GetSpecialOutputFlags(CType(3, AFT.Constants_OMP.nAFTCoeffType), False))
+                                            .TextMatrix(Row, 2) = GetSpecialOutputText(GetSpecialOutputFlags(3, False))
                                             .Cell(CellPropertySettings.flexcpData, Row, 2) = 0
                                         Else
                                             If COMPDATA.AddLossMgr.AddLossItem(AddLossItemID).Category = CAddLoss.addlossCatEnum.addlossCatFlange Then
@@ -136,7 +136,7 @@ Partial Friend Class AddLossPipeForm
                                         .TextMatrix(Row, 1) = ToSTR(AddLossCount)
                                         If COMPDATA.AddLossMgr.AddLossItem(AddLossItemID).IsDynamicK Then
                                             'flow dependent k call
-                                            .TextMatrix(Row, 2) = GetSpecialOutputText(GetSpecialOutputFlags(CType(3, AFT.Constants_OMP.nAFTCoeffType), False))
+                                            .TextMatrix(Row, 2) = GetSpecialOutputText(GetSpecialOutputFlags(3, False))
                                             .Cell(CellPropertySettings.flexcpData, Row, 2) = 0
                                         Else
                                             If COMPDATA.AddLossMgr.AddLossItem(AddLossItemID).Category = CAddLoss.addlossCatEnum.addlossCatFlange Then
@@ -169,7 +169,7 @@ Partial Friend Class AddLossPipeForm
                                         .TextMatrix(Row, 1) = ToSTR(AddLossCount)
                                         If COMPDATA.AddLossMgr.AddLossItem(AddLossItemID).IsDynamicK Then
                                             'flow dependent k call
-                                            .TextMatrix(Row, 2) = GetSpecialOutputText(GetSpecialOutputFlags(CType(3, AFT.Constants_OMP.nAFTCoeffType), False))
+                                            .TextMatrix(Row, 2) = GetSpecialOutputText(GetSpecialOutputFlags(3, False))
                                             .Cell(CellPropertySettings.flexcpData, Row, 2) = 0
                                         Else
                                             If COMPDATA.AddLossMgr.AddLossItem(AddLossItemID).Category = CAddLoss.addlossCatEnum.addlossCatFlange Then
@@ -201,7 +201,7 @@ Partial Friend Class AddLossPipeForm
                                         .TextMatrix(Row, 1) = ToSTR(AddLossCount)
                                         If COMPDATA.AddLossMgr.AddLossItem(AddLossItemID).IsDynamicK Then
                                             'flow dependent k call
-                                            .TextMatrix(Row, 2) = GetSpecialOutputText(GetSpecialOutputFlags(CType(3, AFT.Constants_OMP.nAFTCoeffType), False))
+                                            .TextMatrix(Row, 2) = GetSpecialOutputText(GetSpecialOutputFlags(3, False))
                                             .Cell(CellPropertySettings.flexcpData, Row, 2) = 0
                                         Else
                                             If COMPDATA.AddLossMgr.AddLossItem(AddLossItemID).Category = CAddLoss.addlossCatEnum.addlossCatFlange Then
@@ -233,7 +233,7 @@ Partial Friend Class AddLossPipeForm
                                         .TextMatrix(Row, 1) = ToSTR(AddLossCount)
                                         If COMPDATA.AddLossMgr.AddLossItem(AddLossItemID).IsDynamicK Then
                                             'flow dependent k call
-                                            .TextMatrix(Row, 2) = GetSpecialOutputText(GetSpecialOutputFlags(CType(3, AFT.Constants_OMP.nAFTCoeffType), False))
+                                            .TextMatrix(Row, 2) = GetSpecialOutputText(GetSpecialOutputFlags(3, False))
                                             .Cell(CellPropertySettings.flexcpData, Row, 2) = 0
                                         Else
                                             If COMPDATA.AddLossMgr.AddLossItem(AddLossItemID).Category = CAddLoss.addlossCatEnum.addlossCatFlange Then
@@ -265,7 +265,7 @@ Partial Friend Class AddLossPipeForm
                                         .TextMatrix(Row, 1) = ToSTR(AddLossCount)
                                         If COMPDATA.AddLossMgr.AddLossItem(AddLossItemID).IsDynamicK Then
                                             'flow dependent k call
-                                            .TextMatrix(Row, 2) = GetSpecialOutputText(GetSpecialOutputFlags(CType(3, AFT.Constants_OMP.nAFTCoeffType), False))
+                                            .TextMatrix(Row, 2) = GetSpecialOutputText(GetSpecialOutputFlags(3, False))
                                             .Cell(CellPropertySettings.flexcpData, Row, 2) = 0
                                         Else
                                             If COMPDATA.AddLossMgr.AddLossItem(AddLossItemID).Category = CAddLoss.addlossCatEnum.addlossCatFlange Then

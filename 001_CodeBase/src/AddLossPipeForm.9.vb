@@ -174,6 +174,102 @@ Partial Friend Class AddLossPipeForm
 
     End Sub
 
+    ''' <summary>
+    ''' The bend grid's post-edit handler, as for the other category grids.
+    ''' </summary>
+    Private Sub GRD_AddLoss_Bends_AfterEdit(ByVal sender As System.Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles GRD_AddLoss_Bends.AfterEdit
+
+        AddLoss_Grids_AfterEdit(GRD_AddLoss_Bends, LBL_TotalK_Bends)
+
+    End Sub
+
+    ''' <summary>
+    ''' Slot of mvarTotalCatK and mvarCatCount that holds the area changes of LST_PipeLosses; the
+    ''' grids use the slots of their addlossCatEnum category (their Tag).
+    ''' </summary>
+    Private Enum CategoryEnum
+        cataches = 0
+    End Enum
+
+    ''' <summary>
+    ''' Recomputes a category grid after an edit, in the same way SetPreviousData fills it: each
+    ''' item row with a count shows count times the item's K in column 2 (flow dependent items
+    ''' show the special text and add nothing, flanges get no K), the category total goes to
+    ''' mvarTotalCatK and its label, and the overall total is shown again.
+    ''' </summary>
+    Private Sub AddLoss_Grids_AfterEdit(ByRef LocalGrid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic, ByRef LocalLabel_TotalK As System.Windows.Forms.Label)
+        Dim Row As Integer
+        Dim AddLossItemID As Integer
+        Dim AddLossCount As Integer
+        Dim SectK As Single
+        Dim CatTotalK As Single
+
+        If EXE_Mode Then On Error Resume Next
+
+        CatTotalK = 0
+        With LocalGrid
+            For Row = 1 To .Rows - 1
+                If Strings.Left(CStr(.get_RowData(Row)), 1) = "i" Then
+                    AddLossItemID = CInteger(RightX(.get_RowData(Row), 1), False)
+                    AddLossCount = CInteger(.get_TextMatrix(Row, 1), False)
+                    If AddLossItemID > 0 And AddLossCount > 0 Then
+                        If COMPDATA.AddLossMgr.AddLossItem(AddLossItemID).IsDynamicK Then
+                            .set_TextMatrix(Row, 2, GetSpecialOutputText(GetSpecialOutputFlags(3, False)))
+                            .Cell(CellPropertySettings.flexcpData, Row, 2) = 0
+                        ElseIf COMPDATA.AddLossMgr.AddLossItem(AddLossItemID).Category <> CAddLoss.addlossCatEnum.addlossCatFlange Then
+                            SectK = COMPDATA.AddLossMgr.AddLossItem(AddLossItemID).CalcLossForItem(-1, PipeDiameter, 0) * AddLossCount
+                            .set_TextMatrix(Row, 2, Format(SectK, "###0.00"))
+                            .Cell(CellPropertySettings.flexcpData, Row, 2) = SectK
+                            CatTotalK = CatTotalK + SectK
+                        End If
+                    Else
+                        .set_TextMatrix(Row, 2, "")
+                        .Cell(CellPropertySettings.flexcpData, Row, 2) = 0
+                    End If
+                End If
+            Next Row
+        End With
+
+        mvarTotalCatK(LocalGrid.Tag) = CatTotalK
+        LocalLabel_TotalK.Text = Format(CatTotalK, "###0.00")
+        RecalcCount(LocalGrid)
+        LBL_TotalLossFactor.Text = Format(SumAllCategoryK(), "Fixed")
+
+    End Sub
+
+    ''' <summary>
+    ''' Sets the quantity, the last tab field, of the selected area change entries.
+    ''' </summary>
+    Private Sub ChngQuantity(ByRef List1 As AFTListBox, ByVal NewQuantity As String)
+        Dim Ndx As Integer
+        Dim EntryText As String
+
+        With List1
+            For Ndx = 0 To .Items.Count - 1
+                If .GetSelected(Ndx) Then
+                    EntryText = .AFTList(Ndx).Name
+                    If InStrRev(EntryText, vbTab) > 0 Then
+                        .AFTListChangeNameText(Ndx, Strings.Left(EntryText, InStrRev(EntryText, vbTab)) & NewQuantity)
+                    End If
+                End If
+            Next Ndx
+        End With
+
+    End Sub
+
+    ''' <summary>
+    ''' The K of an area change entry: the second tab field ("description, K, quantity").
+    ''' </summary>
+    Private Function Get_K(ByRef List1 As AFTListBox, ByVal Index As Integer) As Single
+        Dim Fields() As String
+
+        If Index < 0 Then Return 0
+        Fields = Strings.Split(List1.AFTList.Item(Index).Name, vbTab)
+        If UBound(Fields) < 1 Then Return 0
+        Return CSingle(Fields(1), False, False)
+
+    End Function
+
     Private Sub GRD_AddLoss_Bends_BackColorChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GRD_AddLoss_Bends.BackColorChanged
 
     End Sub

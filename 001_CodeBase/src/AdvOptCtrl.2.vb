@@ -12,7 +12,7 @@ Partial Class AdvOptCtrl
     Public WithEvents LBL_GARandomNumberSeed As System.Windows.Forms.Label
     Public WithEvents FRM_Population As System.Windows.Forms.GroupBox
     Public WithEvents TXT_GAPopulation As System.Windows.Forms.TextBox
-    Public WithEvents CMB_GANumDiscreteAboveOptimum As CodeBase.AFTComboBox
+    Friend WithEvents CMB_GANumDiscreteAboveOptimum As CodeBase.AFTComboBox
     Public WithEvents TXT_GAPopulationMultiplier As System.Windows.Forms.TextBox
     Public WithEvents LBL_GANumDiscreteAboveOptimum As System.Windows.Forms.Label
     Public WithEvents FRM_Constraints As System.Windows.Forms.GroupBox
@@ -21,8 +21,8 @@ Partial Class AdvOptCtrl
     Public WithEvents TXT_ViolatedConstraintTol As System.Windows.Forms.TextBox
     Public WithEvents LBL_ViolatedConstraintTol As System.Windows.Forms.Label
     Public WithEvents FRM_Print As System.Windows.Forms.GroupBox
-    Public WithEvents CMB_DebugSeparator As CodeBase.AFTComboBox
-    Public WithEvents CMB_IPRINT As CodeBase.AFTComboBox
+    Friend WithEvents CMB_DebugSeparator As CodeBase.AFTComboBox
+    Friend WithEvents CMB_IPRINT As CodeBase.AFTComboBox
     Public WithEvents LBL_Description As System.Windows.Forms.Label
 
     ''' <summary>

@@ -66,7 +66,7 @@ Friend Class AnnotationForm
     If CopyAnnotForm.DialogResult = System.Windows.Forms.DialogResult.OK Then
       ' The list is 1-based, and entries of 0 or less are skipped.
       For RelativeIndex As Integer = 1 To mvarEditAnnotList.NumElements
-        ElemIndex = CInt(mvarEditAnnotList.Item(RelativeIndex))
+        ElemIndex = CInt(mvarEditAnnotList.Element(RelativeIndex))
         If ElemIndex > 0 Then
           AnnotationMgr.Annotation(ElemIndex).CopyDataFromGrid(TempAnnotation, CopyAnnotForm.GRD_SpecificPipeChanges)
         End If

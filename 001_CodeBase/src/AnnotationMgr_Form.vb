@@ -15,6 +15,11 @@ Friend Class AnnotationMgr_Form
 
 	Private TTController As New ToolTipController
 
+	''' <summary>Reports the error an error handler of this form caught, with the routine it happened in.</summary>
+	Private Sub PrintError(ByVal Routine As String)
+		MsgBox("Error " & CStr(Err.Number) & " in " & Me.Name & "." & Routine & ": " & Err.Description, MsgBoxStyle.Exclamation, AFTAppName)
+	End Sub
+
 	Private Sub SettingsLoad(ByRef AnnotNum As Integer)
 
 		' With no layer set, a modal form falls back to layer 1, the All Objects Layer. A modeless

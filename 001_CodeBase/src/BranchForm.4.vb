@@ -61,6 +61,82 @@ Partial Friend Class BranchForm
     ''' HighlightOn ends where it started. It does nothing while LoadFlag is set, during form
     ''' loading.
     ''' </summary>
+    ''' <summary>
+    ''' F2 toggles the highlighting of the inputs the junction needs; F5 (with Ctrl and/or Shift)
+    ''' jumps to the next or previous junction, F1 opens help; Ctrl+K does nothing here.
+    ''' </summary>
+    Private Sub BranchForm_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+        Dim KeyCode As Integer = eventArgs.KeyCode
+        Dim InvColor As System.Drawing.Color
+
+        If EXE_Mode Then On Error Resume Next
+
+        Select Case KeyCode
+
+            Case System.Windows.Forms.Keys.F2
+                ' HighlightOn flips between 0 and -1 (False and True).
+                HighlightOn = Not HighlightOn
+                If HighlightOn <> ParameterData.Highlight Then
+                    Call FORMMDI.MNU_OptionsHighlight(True)
+                End If
+
+                If HighlightOn = True Then
+                    InvColor = GetHighlightColor()
+                Else
+                    InvColor = System.Drawing.SystemColors.Window
+                End If
+                TXT_Elevation.BackColor = InvColor
+
+            Case Else
+                If eventArgs.Modifiers = System.Windows.Forms.Keys.Control And eventArgs.KeyCode = System.Windows.Forms.Keys.K Then
+                    Exit Sub
+                End If
+                If KeyCode = System.Windows.Forms.Keys.F5 And MaxJctIndex > 1 And FormUsage <> specwinUsageEnum.specwinUsageNormalNoJump Then
+                    Select Case eventArgs.Modifiers
+                        Case System.Windows.Forms.Keys.Control
+                            JumpToJctIndex = FindNextJct(-CurrentJctIndex, False)
+                        Case System.Windows.Forms.Keys.Shift
+                            JumpToJctIndex = FindNextJct(CurrentJctIndex, True)
+                        Case System.Windows.Forms.Keys.Shift Or System.Windows.Forms.Keys.Control
+                            JumpToJctIndex = FindNextJct(-CurrentJctIndex, True)
+                        Case Else
+                            JumpToJctIndex = FindNextJct(CurrentJctIndex, False)
+                    End Select
+                    Call BTN_Jump_Click(BTN_Jump, New System.EventArgs())
+                ElseIf KeyCode = System.Windows.Forms.Keys.F1 Then
+                    Call BTN_Help_Click(BTN_Help, New System.EventArgs())
+                End If
+        End Select
+
+    End Sub
+
+    ''' <summary>
+    ''' Takes the grid of transient Index (0 first, 1 second) into the junction and shows it in
+    ''' the quick graph.
+    ''' </summary>
+    Private Sub UpdateTransGraph(ByRef Index As Integer)
+        Dim Grid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
+
+        If EXE_Mode Then On Error Resume Next
+
+        If Index = 0 Then
+            Grid = GRD_TransientData_FirstTransient
+        Else
+            Grid = GRD_TransientData_SecondTransient
+        End If
+
+        FormJctObj.JBranch.ClearAllTransientData(Index, False)
+        Call FormJctObj.JBranch.TransientData(Index).TransferDataFromGrid(Grid, 1, 1, 1, 0)
+        With FormJctObj.JBranch.TransientData(Index)
+            If .NumDataPoints > 0 Then
+                .XUnits = Grid.TextMatrix(0, 1)
+                .YUnits(1) = Grid.TextMatrix(0, 2)
+                CommonControls.DisplayQuickGraphData(Me, FormJctObj.JBranch.TransientData(Index), "", "", "Junction J" & ToSTR(FormJctObj.Number) & " Transient Data", 0, "", "", "", 1, -1, 100000, -1, -1)
+            End If
+        End With
+
+    End Sub
+
     Private Sub ToggleHighlightTwice()
         If Not LoadFlag Then        'let's not do this if the form is loading.
             BranchForm_KeyDown(Me, New KeyEventArgs(System.Windows.Forms.Keys.F2))
@@ -69,6 +145,23 @@ Partial Friend Class BranchForm
     End Sub
 
 #End Region
+
+    ' The imposed flow is a mass flow (the flow units combo is loaded by LoadFlowRateUnits(1, ...)).
+    Private Const DB_BRANCHBOUNDFLOW As Integer = 1
+    ' Stored when no flow is imposed.
+    Private Const FLOW_NONE As Single = 0
+    Private Const TEMPERATURE_NONE As Single = 0
+    Private Const UNITS_NONE As String = "None"
+    Private Const FLUID_NONE As String = ""
+    ' BoundaryTempEnthFlag: the boundary is given by temperature or by enthalpy.
+    Private Const BTEF_INPUT_TEMPERATURE As Integer = 0
+    Private Const BTEF_INPUT_ENTHALPY As Integer = 1
+    ' Action type of BuildJctTypeScenarioData used by the junction windows' transfer.
+    Private Const USERFORMMSG_TR_QUESTION As Integer = 3
+    ' Version given to the design alerts saved here.
+    Private Const iERROR As Integer = 2
+    ' No image on a tab.
+    Private Const NO_IMAGE As Integer = -1
 
     Private Sub Transfer_Branch_Data()
         '--- 06-04-06

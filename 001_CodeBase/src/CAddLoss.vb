@@ -157,7 +157,7 @@ Friend Class CAddLoss
 
         ERROR_Renamed:
         MsgBox("There has been an error processing your request. Arrow will take steps to shutdown gracefully." &
-               vbCrLf & vbCrLf & vbCrLf & BuildErrorString(("Error in CAddLoss.BuildClassData"), True, Err), MsgBoxStyle.OkOnly + MsgBoxStyle.Critical, ProgramName)
+               vbCrLf & vbCrLf & vbCrLf & BuildErrorString(("Error in CAddLoss.BuildClassData"), True, Err), MsgBoxStyle.OkOnly + MsgBoxStyle.Critical, AFTAppName)
         ShutDownArrow()
     End Function
 
@@ -288,7 +288,7 @@ Friend Class CAddLoss
 
         ERROR_Renamed:
         MsgBox("There has been an error processing your request. Arrow will take steps to shutdown gracefully." &
-               vbCrLf & vbCrLf & vbCrLf & BuildErrorString(("There was an error processing your click on the form."), True, Err), MsgBoxStyle.OkOnly + MsgBoxStyle.Critical, ProgramName)
+               vbCrLf & vbCrLf & vbCrLf & BuildErrorString(("There was an error processing your click on the form."), True, Err), MsgBoxStyle.OkOnly + MsgBoxStyle.Critical, AFTAppName)
         ShutDownArrow()
     End Function
 
@@ -471,7 +471,7 @@ Friend Class CAddLoss
 
         ERROR_Renamed:
         MsgBox("There has been an error processing your request. Arrow will take steps to shutdown gracefully." &
-               vbCrLf & vbCrLf & vbCrLf & BuildErrorString(("There was an Error when parsing Add Losses during open of file: " & FNameOnly(COMPFIL)), True, Err), MsgBoxStyle.OkOnly + MsgBoxStyle.Critical, ProgramName)
+               vbCrLf & vbCrLf & vbCrLf & BuildErrorString(("There was an Error when parsing Add Losses during open of file: " & GetFileNameOnly(ProjectPathName)), True, Err), MsgBoxStyle.OkOnly + MsgBoxStyle.Critical, AFTAppName)
         ShutDownArrow()
     End Sub
 
@@ -499,5 +499,25 @@ Friend Class CAddLoss
     End Sub
 
 #End Region
+
+    ''' <summary>
+    ''' The message of an error report, followed (IncludeDetails) by the error's number, source
+    ''' and description.
+    ''' </summary>
+    Private Shared Function BuildErrorString(ByVal Message As String, ByVal IncludeDetails As Boolean, ByVal ErrorObject As ErrObject) As String
+        Dim Answer As String = Message
+        If IncludeDetails AndAlso ErrorObject IsNot Nothing Then
+            Answer &= vbCrLf & "Error " & ErrorObject.Number & " (" & ErrorObject.Source & "): " & ErrorObject.Description
+        End If
+        Return Answer
+    End Function
+
+    ''' <summary>
+    ''' Runs the program's shutdown after an unrecoverable error in the loss data.
+    ''' </summary>
+    Private Shared Sub ShutDownArrow()
+        Dim Cancelled As Boolean = False
+        WORKMOD.Quit(Cancelled)
+    End Sub
 
 End Class

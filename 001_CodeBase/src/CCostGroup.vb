@@ -72,6 +72,13 @@ Friend Class CCostGroup
         GroupEndHrs = 0
     End Sub
 
+    ''' <summary>
+    ''' Sets GroupStartHrs and GroupEndHrs from the group's items.
+    ''' </summary>
+    Public Sub SetCostDurationHrs()
+        UpdateGroupHours()
+    End Sub
+
     Private Sub RenumberItems()
         For i As Integer = 1 To mvarCostItem.Count
             mvarCostItem(i - 1).Index = i

@@ -4,8 +4,9 @@ Option Explicit On
 ''' A cost database in memory: cost groups (one per pipe material/size/type, junction,
 ''' fitting/loss or energy database) with their cost items, the scale tables the items refer to,
 ''' and the global cost multipliers of each database file read. It reads and writes the cost
-''' sections of a database file ([COST DATA], [SCALE TABLES] and the multiplier keys of
-''' [GENERAL]) and fills the cost database window's grids.
+''' sections of a database file (the pipe, component, additional loss and energy cost sections
+''' and the cost scale tables, under the headings CDatabaseObject.GetDBSectionHeader gives, and
+''' the multiplier keys of [GENERAL]) and fills the cost database window's grids.
 ''' </summary>
 Friend Class CCostManager
 
@@ -22,10 +23,6 @@ Friend Class CCostManager
         Public Data As CRawDataSet
     End Class
 
-    Private Const CostSectionStart As String = "[COST DATA]"
-    Private Const CostSectionEnd As String = "[END COST DATA]"
-    Private Const ScaleSectionStart As String = "[SCALE TABLES]"
-    Private Const ScaleSectionEnd As String = "[END SCALE TABLES]"
     Private Const GroupKey As String = "COSTGROUP="
     Private Const ItemKey As String = "COSTITEM="
     Private Const TableKey As String = "SCALETABLE="
@@ -226,7 +223,9 @@ Friend Class CCostManager
                                ByVal MaterialName As String, ByVal MaterialSize As String, ByVal MaterialType As String, ByVal MonetaryUnits As String,
                                ByVal DependentUnits As String, ByVal CostPer As Integer, ByVal TableUsage As Integer, ByVal CostValue As Single,
                                ByVal SizeScaleTable As String, ByVal TimeScaleTable As String) As Integer
-        Dim GroupIndex As Integer = GetOrAddGroup(CCostGroup.refertypeEnum.refersJunctionCosts, RefersToName, FileName)
+        ' The reference starts with the junction type's name ("Pump, name (configuration)").
+        Dim GroupIndex As Integer = GetOrAddGroup(CCostGroup.refertypeEnum.refersJunctionCosts, RefersToName, FileName,
+                                                  COMPDATA.GetJctTypeFromName(GetFieldFromReference(1, RefersToName, sepTypeEnum.SepTypeComma)))
         Return AddItemToGroup(GroupIndex, NewCostItem(FileName, Name, CostID, MaterialName, MaterialSize, MaterialType, MonetaryUnits, DependentUnits, "None",
                                                       TableUsage, CostValue, SizeScaleTable, TimeScaleTable))
     End Function
@@ -567,41 +566,61 @@ Friend Class CCostManager
     End Function
 
     ''' <summary>
-    ''' Writes every group and its items as the [COST DATA] section.
+    ''' The database file section of the costs of one group type.
+    ''' </summary>
+    Private Function GetCostSectionHeader(ByVal RefersToType As Integer) As String
+        Dim DBObject As New CDatabaseObject
+        Select Case RefersToType
+            Case CCostGroup.refertypeEnum.refersPipeCosts : Return DBObject.GetDBSectionHeader(CDatabaseObject.dbFieldTypes.dbFieldPipeMaterialCost)
+            Case CCostGroup.refertypeEnum.refersJunctionCosts : Return DBObject.GetDBSectionHeader(CDatabaseObject.dbFieldTypes.dbFieldComponentCost)
+            Case CCostGroup.refertypeEnum.refersAddLossCosts : Return DBObject.GetDBSectionHeader(CDatabaseObject.dbFieldTypes.dbFieldAddLossCost)
+            Case CCostGroup.refertypeEnum.refersEnergyCosts : Return DBObject.GetDBSectionHeader(CDatabaseObject.dbFieldTypes.dbFieldEnergyCosts)
+            Case Else : Return DBObject.GetDBSectionHeader(CDatabaseObject.dbFieldTypes.dbFieldScaleTables)
+        End Select
+    End Function
+
+    ''' <summary>
+    ''' Writes the groups and their items, one section per group type that has any.
     ''' </summary>
     Public Sub PrintAllCosts(ByVal FileNum As Integer)
-        PrintLine(FileNum, CostSectionStart)
-        For Each Group As CCostGroup In mvarCostGroup
-            PrintLine(FileNum, GroupKey & CDecimalWrite(ToSTR(Group.RefersToType)) & "," & CDecimalWrite(ToSTR(Group.JctType)) & "," & FieldText(Group.RefersToName))
-            For i As Integer = 1 To Group.NumberOfCostItems
-                With Group.CostItem(i)
-                    PrintLine(FileNum, ItemKey & CDecimalWrite(ToSTR(.CostID)) & "," & CDecimalWrite(ToSTR(.TableUsage)) & "," & CDecimalWrite(ToSTR(.CostValue)) _
-                        & "," & CDecimalWrite(ToSTR(.StartTime)) & "," & CDecimalWrite(ToSTR(.StopTime)) _
-                        & "," & IIf(.UsedByPipe, "1", "0") & "," & IIf(.UsedByJct, "1", "0") _
-                        & "," & FieldText(.Name) & "," & FieldText(.MaterialName) & "," & FieldText(.MaterialSize) & "," & FieldText(.MaterialType) _
-                        & "," & FieldText(.IndependentUnits) & "," & FieldText(.DependentUnits) & "," & FieldText(.Dependent2Units) _
-                        & "," & FieldText(.SizeScaleTable) & "," & FieldText(.TimeScaleTable))
-                End With
-            Next i
+        Dim RefersToTypes() As Integer = {CCostGroup.refertypeEnum.refersPipeCosts, CCostGroup.refertypeEnum.refersJunctionCosts,
+                                          CCostGroup.refertypeEnum.refersAddLossCosts, CCostGroup.refertypeEnum.refersEnergyCosts}
+        For Each RefersToType As Integer In RefersToTypes
+            If Not mvarCostGroup.Exists(Function(g) g.RefersToType = RefersToType) Then Continue For
+            PrintLine(FileNum, "")
+            PrintLine(FileNum, GetCostSectionHeader(RefersToType))
+            For Each Group As CCostGroup In mvarCostGroup
+                If Group.RefersToType <> RefersToType Then Continue For
+                PrintLine(FileNum, GroupKey & CDecimalWrite(ToSTR(Group.RefersToType)) & "," & CDecimalWrite(ToSTR(Group.JctType)) & "," & FieldText(Group.RefersToName))
+                For i As Integer = 1 To Group.NumberOfCostItems
+                    With Group.CostItem(i)
+                        PrintLine(FileNum, ItemKey & CDecimalWrite(ToSTR(.CostID)) & "," & CDecimalWrite(ToSTR(.TableUsage)) & "," & CDecimalWrite(ToSTR(.CostValue)) _
+                            & "," & CDecimalWrite(ToSTR(.StartTime)) & "," & CDecimalWrite(ToSTR(.StopTime)) _
+                            & "," & IIf(.UsedByPipe, "1", "0") & "," & IIf(.UsedByJct, "1", "0") _
+                            & "," & FieldText(.Name) & "," & FieldText(.MaterialName) & "," & FieldText(.MaterialSize) & "," & FieldText(.MaterialType) _
+                            & "," & FieldText(.IndependentUnits) & "," & FieldText(.DependentUnits) & "," & FieldText(.Dependent2Units) _
+                            & "," & FieldText(.SizeScaleTable) & "," & FieldText(.TimeScaleTable))
+                    End With
+                Next i
+            Next
         Next
-        PrintLine(FileNum, CostSectionEnd)
     End Sub
 
     ''' <summary>
-    ''' Writes every scale table as the [SCALE TABLES] section: a name line, then its data line.
+    ''' Writes every scale table in the cost scale tables section: a name line, then its data line.
     ''' </summary>
     Public Sub PrintAllScaleTables(ByVal FileNum As Integer)
-        PrintLine(FileNum, ScaleSectionStart)
+        PrintLine(FileNum, "")
+        PrintLine(FileNum, GetCostSectionHeader(0))
         For Each Table As ScaleTableInfo In mvarScaleTable
             PrintLine(FileNum, TableKey & CDecimalWrite(ToSTR(Table.TableType)) & "," & CDecimalWrite(ToSTR(Table.TableFormat)) & "," & FieldText(Table.Name))
             PrintLine(FileNum, TableDataKey & Table.Data.BuildDataSetData(False))
         Next
-        PrintLine(FileNum, ScaleSectionEnd)
     End Sub
 
     ''' <summary>
-    ''' Reads the groups of one type from the [COST DATA] section of a database file (by name;
-    ''' FileNum stays where it is). Returns the number of items read.
+    ''' Reads the groups of one type from their section of a database file (by name; FileNum
+    ''' stays where it is). A section runs to the next heading. Returns the number of items read.
     ''' </summary>
     Private Function ReadCostGroups(ByVal FileName As String, ByVal RefersToType As Integer) As Integer
         Dim Lines() As String = ReadFileLines(FileName)
@@ -611,20 +630,19 @@ Friend Class CCostManager
         Dim Item As CCostItem
         Dim NumRead As Integer = 0
 
+        Dim Header As String = UCase(GetCostSectionHeader(RefersToType))
         For Each LineText As String In Lines
             LineText = Trim(LineText)
-            If UCase(LineText) = CostSectionStart Then
-                InSection = True
-            ElseIf UCase(LineText) = CostSectionEnd Then
-                InSection = False
+            If Left(LineText, 1) = "[" Then
+                InSection = (UCase(LineText) = Header)
             ElseIf InSection AndAlso UCase(Left(LineText, Len(GroupKey))) = GroupKey Then
-                Fields = Split(Mid(LineText, Len(GroupKey) + 1), ",")
+                Fields = Strings.Split(Mid(LineText, Len(GroupKey) + 1), ",")
                 GroupIndex = 0
                 If CInteger(CDecimalRead(FieldValue(Fields, 0)), False) = RefersToType Then
                     GroupIndex = GetOrAddGroup(RefersToType, FieldValue(Fields, 2), FileName, CInteger(CDecimalRead(FieldValue(Fields, 1)), False))
                 End If
             ElseIf InSection AndAlso GroupIndex > 0 AndAlso UCase(Left(LineText, Len(ItemKey))) = ItemKey Then
-                Fields = Split(Mid(LineText, Len(ItemKey) + 1), ",")
+                Fields = Strings.Split(Mid(LineText, Len(ItemKey) + 1), ",")
                 Item = NewCostItem(FileName, FieldValue(Fields, 7), CInteger(CDecimalRead(FieldValue(Fields, 0)), False), FieldValue(Fields, 8), FieldValue(Fields, 9), FieldValue(Fields, 10),
                                    FieldValue(Fields, 11), FieldValue(Fields, 12), FieldValue(Fields, 13), CInteger(CDecimalRead(FieldValue(Fields, 1)), False),
                                    CSingle(CDecimalRead(FieldValue(Fields, 2)), False, False), FieldValue(Fields, 14), FieldValue(Fields, 15))
@@ -675,7 +693,7 @@ Friend Class CCostManager
     End Sub
 
     ''' <summary>
-    ''' Reads the [SCALE TABLES] section of a database file; DBIndex ties the tables to the
+    ''' Reads the cost scale tables section of a database file; DBIndex ties the tables to the
     ''' database they came from.
     ''' </summary>
     Public Sub ReadAllScaleTables(ByVal FileName As String, ByVal FileNum As Integer, Optional ByVal OtherFormat As Boolean = False, Optional ByVal DBIndex As Integer = 0)
@@ -687,14 +705,13 @@ Friend Class CCostManager
         Dim Data As CRawDataSet
         Dim IPos, Index As Integer
 
+        Dim Header As String = UCase(GetCostSectionHeader(0))
         For Each LineText As String In Lines
             LineText = Trim(LineText)
-            If UCase(LineText) = ScaleSectionStart Then
-                InSection = True
-            ElseIf UCase(LineText) = ScaleSectionEnd Then
-                InSection = False
+            If Left(LineText, 1) = "[" Then
+                InSection = (UCase(LineText) = Header)
             ElseIf InSection AndAlso UCase(Left(LineText, Len(TableKey))) = TableKey Then
-                Fields = Split(Mid(LineText, Len(TableKey) + 1), ",")
+                Fields = Strings.Split(Mid(LineText, Len(TableKey) + 1), ",")
                 TableType = CInteger(CDecimalRead(FieldValue(Fields, 0)), False)
                 TableFormat = CInteger(CDecimalRead(FieldValue(Fields, 1)), False)
                 TableName = FieldValue(Fields, 2)

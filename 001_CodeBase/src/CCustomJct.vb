@@ -91,67 +91,67 @@ Friend Class CCustomJct
         If EXE_Mode Then On Error Resume Next
 
         ' Initialize internal object and internal type variables
-        If JctType = JctTypeEnum.AreaChange Then
+        If JctType = JunctionTypeEnum.AREA_CHANGE Then
             ' Area Change Jct
             mvarInternalType = New CJctAreaChange
-        ElseIf JctType = JctTypeEnum.Branch Then ' Moved from standard Jct's
+        ElseIf JctType = JunctionTypeEnum.BRANCH Then ' Moved from standard Jct's
             ' Branch
             mvarInternalType = New CJctBranch
-        ElseIf JctType = JctTypeEnum.CheckValve Then
+        ElseIf JctType = JunctionTypeEnum.CHECK_VALVE Then
             ' Check Valve
             mvarInternalType = New CJctCheckValve
-        ElseIf JctType = JctTypeEnum.ControlValve Then
+        ElseIf JctType = JunctionTypeEnum.CONTROL_VALVE Then
             ' Control Valve
             mvarInternalType = New CJctControlValve
-        ElseIf JctType = JctTypeEnum.DeadEnd Then
+        ElseIf JctType = JunctionTypeEnum.DEAD_END Then
             ' DeadEnd
             mvarInternalType = New CJctDeadEnd
-        ElseIf JctType = JctTypeEnum.Elbow Then
+        ElseIf JctType = JunctionTypeEnum.ELBOW Then
             ' Elbow
             mvarInternalType = New CJctElbow
-        ElseIf JctType = JctTypeEnum.FlowKnown Then
+        ElseIf JctType = JunctionTypeEnum.FLOW_KNOWN Then
             ' Flow Known
             mvarInternalType = New CJctFlowKnown
-        ElseIf JctType = JctTypeEnum.GenericCompressor Then
+        ElseIf JctType = JunctionTypeEnum.GENCOMP Then
             ' Generic Compressor
             mvarInternalType = New CJctGenComp
-        ElseIf JctType = JctTypeEnum.HeatExchanger Then
+        ElseIf JctType = JunctionTypeEnum.HEAT_EXCH Then
             ' Heat Exchanger
             mvarInternalType = New CJctHeatExch
         ElseIf JctType = JctTypeEnum.ManualControlValve Then
             ' Manaual Control Valve
-        ElseIf JctType = JctTypeEnum.Orifice Then
+        ElseIf JctType = JunctionTypeEnum.ORIFICE Then
             ' Orifice
             mvarInternalType = New CJctOrifice
-        ElseIf JctType = JctTypeEnum.PressureKnown Then
+        ElseIf JctType = JunctionTypeEnum.PRESSURE_KNOWN Then
             ' Pressure Known
             mvarInternalType = New CJctPressureKnown
-        ElseIf JctType = JctTypeEnum.Pump Then ' Moved from standard Jct's
+        ElseIf JctType = JunctionTypeEnum.PUMP Then ' Moved from standard Jct's
             ' Pump
             mvarInternalType = New CJctPump
-        ElseIf JctType = JctTypeEnum.ReliefValve Then
+        ElseIf JctType = JunctionTypeEnum.RELIEF_VALVE Then
             ' Relief Valve
             mvarInternalType = New CJctReliefValve
-        ElseIf JctType = JctTypeEnum.Screen Then ' Junction Screen Type
+        ElseIf JctType = JunctionTypeEnum.SCREEN_LOSS Then ' Junction Screen Type
             ' Screen
             mvarInternalType = New CJctScreen
-        ElseIf JctType = JctTypeEnum.Spray Then
+        ElseIf JctType = JunctionTypeEnum.SPRAY Then
             ' Spray Model
             mvarInternalType = New CJctSpray
-        ElseIf JctType = JctTypeEnum.Tank Then
+        ElseIf JctType = JunctionTypeEnum.TANK Then
             ' Tank
             mvarInternalType = New CJctTank
-        ElseIf JctType = JctTypeEnum.TeeWye Then ' Moved from standard Jct's
+        ElseIf JctType = JunctionTypeEnum.TEE_AND_WYE Then ' Moved from standard Jct's
             ' Tee Wye
             mvarInternalType = New CJctTeeWye
-        ElseIf JctType = JctTypeEnum.ThreeWayValve Then
+        ElseIf JctType = JunctionTypeEnum.THREE_WAY_VALVE Then
             ' Three Way Valve
             mvarInternalType = New CJctThreeWayValve
         ElseIf JctType = JctTypeEnum.Transition Then
-        ElseIf JctType = JctTypeEnum.Valve Then
+        ElseIf JctType = JunctionTypeEnum.VALVE Then
             ' Valve
             mvarInternalType = New CJctValve
-        ElseIf JctType = JctTypeEnum.Venturi Then
+        ElseIf JctType = JunctionTypeEnum.VENTURI Then
             ' Venturi
             mvarInternalType = New CJctVenturi
         ElseIf JctType = JctTypeEnum.Welds Then
@@ -328,7 +328,7 @@ Friend Class CCustomJct
                         mvarRawDataSet(curSetNum) = New CRawDataSet
 
                         ' Pump data sets are given three Y groups before the set is parsed.
-                        If JctType = JctTypeEnum.Pump Then
+                        If JctType = JunctionTypeEnum.PUMP Then
                             ' reset the number of Y groups
                             mvarRawDataSet(curSetNum).ResetNumYGroups(3)
                         End If

@@ -87,6 +87,20 @@ Friend Class CDatabaseObject
 		dbsourcetypeNetworkUser = 4
 		dbsourcetypeExternal = 5
 		dbsourcetypeKBase = 6 'any knowledge base databases that have been downloaded
+		dbsourcetypeRENVEVIAPipeMat = 7 'the program's own pipe material library (read-only)
+	End Enum
+	
+	''' <summary>
+	''' The sections CUSTOM.ListDBSectionItems lists item by item, by their dbFieldTypes code: the
+	''' first field of an item line names it, except for pipe materials (material, size, type) and
+	''' fitting losses (read as a CAddLoss).
+	''' </summary>
+	Public Enum enumDBSectionType
+		secTypeUserData = dbFieldTypes.dbFieldFluids
+		secTypeAllCust = dbFieldTypes.dbFieldComponent
+		secTypeCompCurve = dbFieldTypes.dbFieldMaterial
+		SecTypePumps = dbFieldTypes.dbFieldSolids
+		secTypeAddLoss = dbFieldTypes.dbFieldCustomFittingLoss
 	End Enum
 	
 	Public Enum dbcategoryEnum

@@ -1,7 +1,6 @@
 Option Strict Off
 Option Explicit On
 
-Imports DevExpress.XtraCharts
 
 ''' <summary>
 ''' The look of a graph, kept with a graph list item so that the graph is drawn the same way when
@@ -20,8 +19,8 @@ Friend Class CGraphSetFormat
     Friend Class Annotation
         Public Property Name As String = ""
         Public Property Text As String = ""
-        Public Property ShapeKind As ShapeKind = ShapeKind.Rectangle
-        Public Property ConnectorStyle As AnnotationConnectorStyle = AnnotationConnectorStyle.Line
+        Public Property ShapeKind As DevExpress.XtraCharts.ShapeKind = DevExpress.XtraCharts.ShapeKind.Rectangle
+        Public Property ConnectorStyle As DevExpress.XtraCharts.AnnotationConnectorStyle = DevExpress.XtraCharts.AnnotationConnectorStyle.Line
         Public Property BackColor As Color = Color.White
         Public Property TextColor As Color = Color.Black
         Public Property BorderColor As Color = Color.Black
@@ -39,7 +38,7 @@ Friend Class CGraphSetFormat
             Me.Text = If(Text, "")
         End Sub
 
-        Public Sub New(ByVal ta As TextAnnotation)
+        Public Sub New(ByVal ta As DevExpress.XtraCharts.TextAnnotation)
             If ta Is Nothing Then Exit Sub
             Name = If(ta.Name, "")
             Text = If(ta.Text, "")
@@ -53,13 +52,13 @@ Friend Class CGraphSetFormat
                 FontName = ta.Font.Name
                 FontSize = ta.Font.Size
             End If
-            Dim pa As PaneAnchorPoint = TryCast(ta.AnchorPoint, PaneAnchorPoint)
+            Dim pa As DevExpress.XtraCharts.PaneAnchorPoint = TryCast(ta.AnchorPoint, DevExpress.XtraCharts.PaneAnchorPoint)
             If pa IsNot Nothing AndAlso pa.AxisXCoordinate.AxisValue IsNot Nothing AndAlso pa.AxisYCoordinate.AxisValue IsNot Nothing Then
                 AnchorX = CDbl(pa.AxisXCoordinate.AxisValue)
                 AnchorY = CDbl(pa.AxisYCoordinate.AxisValue)
                 HasAnchor = True
             End If
-            Dim rp As RelativePosition = TryCast(ta.ShapePosition, RelativePosition)
+            Dim rp As DevExpress.XtraCharts.RelativePosition = TryCast(ta.ShapePosition, DevExpress.XtraCharts.RelativePosition)
             If rp IsNot Nothing Then
                 Angle = rp.Angle
                 ConnectorLength = rp.ConnectorLength
@@ -67,8 +66,8 @@ Friend Class CGraphSetFormat
         End Sub
 
         ''' <summary>A chart annotation drawn as this one, pointing at the graph's axes.</summary>
-        Public Function ToTextAnnotation(ByVal gf As GraphForm) As TextAnnotation
-            Dim ta As New TextAnnotation(Name, Text)
+        Public Function ToTextAnnotation(ByVal gf As GraphForm) As DevExpress.XtraCharts.TextAnnotation
+            Dim ta As New DevExpress.XtraCharts.TextAnnotation(Name, Text)
             ta.ShapeKind = ShapeKind
             ta.ConnectorStyle = ConnectorStyle
             ta.BackColor = BackColor
@@ -77,14 +76,14 @@ Friend Class CGraphSetFormat
             ta.Border.Thickness = BorderThickness
             ta.Font = New Font(FontName, FontSize)
             If HasAnchor Then
-                Dim pa As New PaneAnchorPoint
+                Dim pa As New DevExpress.XtraCharts.PaneAnchorPoint
                 pa.AxisXCoordinate.Axis = gf.GraphAxisX
                 pa.AxisXCoordinate.AxisValue = AnchorX
                 pa.AxisYCoordinate.Axis = gf.GraphAxisY
                 pa.AxisYCoordinate.AxisValue = AnchorY
                 ta.AnchorPoint = pa
             End If
-            Dim rp As New RelativePosition
+            Dim rp As New DevExpress.XtraCharts.RelativePosition
             rp.Angle = Angle
             rp.ConnectorLength = ConnectorLength
             ta.ShapePosition = rp
@@ -115,8 +114,8 @@ Friend Class CGraphSetFormat
             Dim d As Dictionary(Of String, String) = CGraphSet.UnpackFields(s)
             Dim a As New Annotation(CGraphSet.GetStr(d, "Text"))
             a.Name = CGraphSet.GetStr(d, "Name")
-            a.ShapeKind = CGraphSet.GetInt(d, "ShapeKind", CInt(ShapeKind.Rectangle))
-            a.ConnectorStyle = CGraphSet.GetInt(d, "ConnectorStyle", CInt(AnnotationConnectorStyle.Line))
+            a.ShapeKind = CGraphSet.GetInt(d, "ShapeKind", CInt(DevExpress.XtraCharts.ShapeKind.Rectangle))
+            a.ConnectorStyle = CGraphSet.GetInt(d, "ConnectorStyle", CInt(DevExpress.XtraCharts.AnnotationConnectorStyle.Line))
             a.BackColor = Color.FromArgb(CGraphSet.GetInt(d, "BackColor", Color.White.ToArgb))
             a.TextColor = Color.FromArgb(CGraphSet.GetInt(d, "TextColor", Color.Black.ToArgb))
             a.BorderColor = Color.FromArgb(CGraphSet.GetInt(d, "BorderColor", Color.Black.ToArgb))
@@ -242,13 +241,13 @@ Friend Class CGraphSetFormat
         LegendVisible = gf.GRA_Data.Legend.Visibility <> DevExpress.Utils.DefaultBoolean.False
 
         SeriesFormats.Clear()
-        For Each s As Series In gf.GRA_Data.Series
+        For Each s As DevExpress.XtraCharts.Series In gf.GRA_Data.Series
             If s.Name = "Junctions" Then Continue For
             Dim sf As New SeriesFormat
             sf.LegendText = If(s.LegendText, "")
             sf.Visible = s.Visible
-            If TypeOf s.View Is SwiftPlotSeriesView Then
-                With CType(s.View, SwiftPlotSeriesView)
+            If TypeOf s.View Is DevExpress.XtraCharts.SwiftPlotSeriesView Then
+                With CType(s.View, DevExpress.XtraCharts.SwiftPlotSeriesView)
                     sf.ColorArgb = .Color.ToArgb
                     sf.Thickness = .LineStyle.Thickness
                     sf.DashStyle = CInt(.LineStyle.DashStyle)
@@ -259,8 +258,8 @@ Friend Class CGraphSetFormat
 
         Annotations.Clear()
         For Each a As Object In gf.GRA_Data.AnnotationRepository
-            If TypeOf a Is TextAnnotation Then
-                Dim ta As TextAnnotation = CType(a, TextAnnotation)
+            If TypeOf a Is DevExpress.XtraCharts.TextAnnotation Then
+                Dim ta As DevExpress.XtraCharts.TextAnnotation = CType(a, DevExpress.XtraCharts.TextAnnotation)
                 ' Temporary annotations (names starting with TEMP) are not kept.
                 If ta.Name IsNot Nothing AndAlso ta.Name.ToUpper.StartsWith("TEMP") Then Continue For
                 Annotations.Add(New Annotation(ta))
@@ -268,7 +267,7 @@ Friend Class CGraphSetFormat
         Next
     End Sub
 
-    Private Shared Sub ReadRange(ByVal ax As Axis2D, ByRef MinValue As Double, ByRef MaxValue As Double)
+    Private Shared Sub ReadRange(ByVal ax As DevExpress.XtraCharts.Axis2D, ByRef MinValue As Double, ByRef MaxValue As Double)
         Try
             MinValue = CDbl(ax.VisualRange.MinValue)
             MaxValue = CDbl(ax.VisualRange.MaxValue)
@@ -322,15 +321,15 @@ Friend Class CGraphSetFormat
         gf.GRA_Data.Legend.Visibility = If(LegendVisible, DevExpress.Utils.DefaultBoolean.True, DevExpress.Utils.DefaultBoolean.False)
 
         Dim i As Integer = 0
-        For Each s As Series In gf.GRA_Data.Series
+        For Each s As DevExpress.XtraCharts.Series In gf.GRA_Data.Series
             If s.Name = "Junctions" Then Continue For
             If i >= SeriesFormats.Count Then Exit For
             Dim sf As SeriesFormat = SeriesFormats(i)
-            If TypeOf s.View Is SwiftPlotSeriesView Then
-                With CType(s.View, SwiftPlotSeriesView)
+            If TypeOf s.View Is DevExpress.XtraCharts.SwiftPlotSeriesView Then
+                With CType(s.View, DevExpress.XtraCharts.SwiftPlotSeriesView)
                     .Color = Color.FromArgb(sf.ColorArgb)
                     .LineStyle.Thickness = sf.Thickness
-                    .LineStyle.DashStyle = CType(sf.DashStyle, DashStyle)
+                    .LineStyle.DashStyle = CType(sf.DashStyle, DevExpress.XtraCharts.DashStyle)
                 End With
             End If
             s.Visible = sf.Visible
@@ -341,7 +340,7 @@ Friend Class CGraphSetFormat
         gf.GRA_Data.Invalidate()
     End Sub
 
-    Private Shared Sub ApplyRange(ByVal ax As Axis2D, ByVal Auto As Boolean, ByVal MinValue As Double, ByVal MaxValue As Double)
+    Private Shared Sub ApplyRange(ByVal ax As DevExpress.XtraCharts.Axis2D, ByVal Auto As Boolean, ByVal MinValue As Double, ByVal MaxValue As Double)
         If Auto Or MaxValue <= MinValue Then
             ax.VisualRange.Auto = True
         Else

@@ -239,15 +239,15 @@ Partial Friend Class CJctCommon
                                 Case jctDesignAlertsReplaceExisting
                                     ClearAllDesignAlerts()
                                     For ObjectIndex = 1 To .NumDesignAlerts
-                                        AddDesignAlert(.DesignAlert(ObjectIndex), .DesignAlertVersion(ObjectIndex), objtypesEnum.objtypeJct)
+                                        AddDesignAlert(.DesignAlertSetID(ObjectIndex), .DesignAlertVersion(ObjectIndex), objtypesEnum.objtypeJct)
                                     Next ObjectIndex
                                 Case jctDesignAlertsAppendToExisting
                                     For ObjectIndex = 1 To .NumDesignAlerts
                                         ' An index of 0 means the alert is not on this junction
                                         ' yet. Appending adds only those alerts and keeps the
                                         ' existing ones.
-                                        If GetDesignAlertIndexInObject(.DesignAlert(ObjectIndex)) = 0 Then
-                                            AddDesignAlert(.DesignAlert(ObjectIndex), .DesignAlertVersion(ObjectIndex), objtypesEnum.objtypeJct)
+                                        If GetDesignAlertIndexInObject(.DesignAlertSetID(ObjectIndex)) = 0 Then
+                                            AddDesignAlert(.DesignAlertSetID(ObjectIndex), .DesignAlertVersion(ObjectIndex), objtypesEnum.objtypeJct)
                                         End If
                                     Next ObjectIndex
                                 Case jctDesignAlertsLeaveExisting
@@ -256,9 +256,9 @@ Partial Friend Class CJctCommon
                                     ' Only the source's alerts that this junction holds are
                                     ' removed. Alerts the source lacks stay.
                                     For ObjectIndex = 1 To .NumDesignAlerts
-                                        CurrentVersion = GetDesignAlertIndexInObject(.DesignAlert(ObjectIndex))
+                                        CurrentVersion = GetDesignAlertIndexInObject(.DesignAlertSetID(ObjectIndex))
                                         If CurrentVersion > 0 Then
-                                            RemoveDesignAlert(.DesignAlert(ObjectIndex))
+                                            RemoveDesignAlert(.DesignAlertSetID(ObjectIndex))
                                         End If
                                     Next ObjectIndex
                                 Case Else

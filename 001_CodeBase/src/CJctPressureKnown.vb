@@ -166,6 +166,37 @@ Friend Class CJctPressureKnown
         K_Out(FromIndex) = 0
     End Sub
 
+    ''' <summary>
+    ''' Puts the per-pipe values, read in the saved pipe order OrigPipeTags, into the parent's
+    ''' current pipe order.
+    ''' </summary>
+    Public Sub ReorderPipeValues(ByRef OrigPipeTags() As Integer, ByVal NumOldPipes As Integer)
+        Dim i As Integer
+        Dim j As Integer
+        Dim OldKIn() As Single
+        Dim OldKOut() As Single
+
+        If EXE_Mode Then On Error Resume Next
+
+        If ParentJctIndex <= 0 Then Exit Sub
+        If NumOldPipes <> JctObj(ParentJctIndex).NumberOfPipes Then Exit Sub
+        ReDim OldKIn(NumOldPipes)
+        ReDim OldKOut(NumOldPipes)
+        For i = 1 To NumOldPipes
+            OldKIn(i) = K_In(i)
+            OldKOut(i) = K_Out(i)
+        Next i
+        For j = 1 To NumOldPipes
+            For i = 1 To NumOldPipes
+                If OrigPipeTags(i) = JctObj(ParentJctIndex).PipeNumber(j) Then
+                    K_In(j) = OldKIn(i)
+                    K_Out(j) = OldKOut(i)
+                    Exit For
+                End If
+            Next i
+        Next j
+    End Sub
+
     Default Public Property TransientData(ByVal Index As Integer) As CRawDataSet
         Get
             TransientData = mvarTransientData(Index)

@@ -10,6 +10,11 @@ Friend Class CMatInsThermalProps
     Private mvarThermalPropType() As Integer
     Private mvarThermalPropName() As String
     Private mvarNativeTemperatureUnitsIndex() As Integer
+    ''' <summary>
+    ''' The temperature units the property fits are written in; mvarNativeTemperatureUnitsIndex
+    ''' points into this list.
+    ''' </summary>
+    Private TemperatureUnitsList As New List(Of String)
     Private RawDataCond() As CRawDataSet
     Private Enum condSourceEnum
         condSourcePipe = 0
@@ -252,4 +257,25 @@ Friend Class CMatInsThermalProps
         Next thermalNum
         RawDataCond = Nothing
     End Sub
+    ''' <summary>
+    ''' The place of Units in TemperatureUnitsList, adding it when new.
+    ''' </summary>
+    Private Function GetTemperatureUnitsIndex(ByVal Units As String) As Integer
+        Dim Index As Integer = TemperatureUnitsList.IndexOf(Units)
+        If Index < 0 Then
+            TemperatureUnitsList.Add(Units)
+            Index = TemperatureUnitsList.Count - 1
+        End If
+        Return Index
+    End Function
+
+    ''' <summary>
+    ''' A solver temperature in the units of list entry UnitsIndex; unknown units leave it as it is.
+    ''' </summary>
+    Private Function GetTemperatureForProperty(ByVal Temperature As Single, ByVal UnitsIndex As Integer) As Single
+        If UnitsIndex < 0 OrElse UnitsIndex >= TemperatureUnitsList.Count Then Return Temperature
+        If Not UnitsExist(TemperatureUnitsList(UnitsIndex)) Then Return Temperature
+        Return ConvertTemperature(Temperature, "", TemperatureUnitsList(UnitsIndex))
+    End Function
+
 End Class

@@ -34,6 +34,17 @@ Partial Module COMMON
 
     End Function
 
+    ' The same for a message built in a StringBuilder.
+    Public Function ShowMessage(ByVal msg As System.Text.StringBuilder, _
+                                Optional ByVal ButtonType As MessageBoxButtons = MessageBoxButtons.OK, _
+                                Optional ByVal IconType As MessageBoxIcon = MessageBoxIcon.None, _
+                                Optional ByVal Owner As IWin32Window = Nothing, _
+                                Optional ByVal HelpTopic As HelpSource.HelpEnum = HelpSource.HelpEnum.None, _
+                                Optional ByVal DefaultButton As MessageBoxDefaultButton = MessageBoxDefaultButton.Button1, _
+                                Optional ByVal Details As String = Nothing) As DialogResult
+        Return ShowMessage(msg.ToString(), ButtonType, IconType, Owner, HelpTopic, DefaultButton, Details)
+    End Function
+
     ' The same without a help topic.
     Public Function ShowMessage(ByVal msg As String, ByVal ButtonType As MessageBoxButtons, ByVal IconType As MessageBoxIcon, _
                                 ByVal Owner As IWin32Window, ByVal DefaultButton As MessageBoxDefaultButton) As DialogResult
@@ -46,5 +57,21 @@ Partial Module COMMON
         If Not EmptyString(Context) Then msg = Context & vbCrLf & vbCrLf & msg
         ShowMessage(msg, MessageBoxButtons.OK, MessageBoxIcon.Error, Owner)
     End Sub
+
+    ' The largest and smallest magnitudes of Array(1 To MaxIndex), the 1-based output arrays
+    ' of the main program.
+    Friend Sub Find_MaxMin_AbsoluteValues_In_Array(ByVal Array() As Double, ByVal MaxIndex As Integer, ByRef MaxValue As Double, ByRef MinValue As Double)
+        Find_MaxMin_AbsoluteValues_In_Array(Array, 1, MaxIndex, MaxValue, MinValue)
+    End Sub
+
+    ' Selects the item of a list box that Find_ListBox_ListIndex finds for ListBox_Text (with the
+    ' same matching flags), as Change_ComboBox_ListIndex does for a combo box. False means the text
+    ' was not found and the selection was kept.
+    Friend Function Change_ListBox_ListIndex(ByVal List1 As ListBox, ByVal ListBox_Text As String, Optional ByVal MatchFlag1 As Boolean = False, Optional ByVal MatchFlag2 As Boolean = False, Optional ByVal Reserved3 As Boolean = False) As Boolean
+        Dim NewIndex As Integer = Find_ListBox_ListIndex(List1, ListBox_Text, MatchFlag1, MatchFlag2)
+        If NewIndex < 0 Then Return False
+        List1.SelectedIndex = NewIndex
+        Return True
+    End Function
 
 End Module

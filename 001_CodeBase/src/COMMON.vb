@@ -1393,4 +1393,49 @@ ExitFunction:
     End Sub
     Public Sub CopyArraySingle_DEAD(ByRef SourceArray() As Single, ByRef TargetArray() As Single, ByRef Size1 As Object, Optional ByRef Size2 As Object = 0, Optional ByRef Size3 As Object = 0)
     End Sub
+    ' The last error a solver library reported (set where its calls return an error), for
+    ' HandleErr to report instead of the program's own error.
+    Public cErrorOccurredInDLL As Boolean
+    Public cErrorDLLName As String = ""
+    Public cErrorNumberFromDLL As Integer
+    Public cErrorSourceFromDLL As String = ""
+    Public cErrorDescription As String = ""
+
+    ' The source of the error trapped by the current On Error handler.
+    Public ReadOnly Property ERR_SOURCE As String
+        Get
+            Return Err.Source
+        End Get
+    End Property
+
+    ' Reports the error trapped in ModuleName.ProcName: the library's error when one occurred in
+    ' a library (the library state is then cleared), else the program's own (Err).
+    Public Sub HandleErr(ByVal ErrSource As String, ByVal ModuleName As String, ByVal ProcName As String, ByVal Description As String, ByVal OccurredInDLL As Boolean, ByVal DLLName As String, ByVal DLLErrNumber As Integer, ByVal DLLErrSource As String)
+        Dim MsgText As String
+        MsgText = "The following error has occurred in " & ModuleName & "." & ProcName & ":" & vbCrLf
+        If OccurredInDLL Then
+            MsgText = MsgText & Space(6) & "Error " & CStr(DLLErrNumber) & " in " & DLLName & " (" & DLLErrSource & "): " & Description
+            cErrorOccurredInDLL = False
+            cErrorDLLName = ""
+            cErrorNumberFromDLL = 0
+            cErrorSourceFromDLL = ""
+            cErrorDescription = ""
+        Else
+            MsgText = MsgText & Space(6) & "Error " & CStr(Err.Number) & " (" & ErrSource & "): " & Err.Description
+        End If
+        WriteDebugLineToFile(MsgText)
+        Beep()
+        MsgBox(MsgText, MsgBoxStyle.Exclamation, AFTAppName)
+    End Sub
+
+    ' Reports error ErrNumber (ErrDescription) trapped in ModuleName.ProcName.
+    Public Sub ProcessError(ByVal ModuleName As String, ByVal ProcName As String, ByVal ErrNumber As Integer, ByVal ErrDescription As String)
+        Dim MsgText As String
+        MsgText = "The following error has occurred in " & ModuleName & "." & ProcName & ":" & vbCrLf
+        MsgText = MsgText & Space(6) & "Error " & CStr(ErrNumber) & ": " & ErrDescription
+        WriteDebugLineToFile(MsgText)
+        Beep()
+        MsgBox(MsgText, MsgBoxStyle.Exclamation, AFTAppName)
+    End Sub
+
 End Module

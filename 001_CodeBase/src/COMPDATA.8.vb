@@ -311,6 +311,35 @@ Partial Module COMPDATA
         Isometric = 1
     End Enum
 
+    'This function returns a string corresponding to the chosen enum value, for use as a label.
+    Public Function Text(ByVal CheckpointDiagFreq As CheckpointDiagFreq)
+        ' An enum value not listed falls through and returns Nothing, since the function has no
+        ' return type and no final Return.
+        Select Case CheckpointDiagFreq
+            Case CheckpointDiagFreq.Always
+                Return "Always"
+            Case CheckpointDiagFreq.OnError
+                Return "On Simulation-Ending Error"
+            Case CheckpointDiagFreq.Never
+                Return "Never"
+        End Select
+    End Function
+
+    ' When a checkpoint file of the transient run is written.
+    Public Enum CheckpointDiagFreq As Integer
+        [Always] = 0
+        [OnError] = 1
+        Never = 2
+    End Enum
+
+    ' Pipe friction in the transient run: the steady friction throughout, or a time varying one
+    ' (simple, or Brunone's unsteady model).
+    Public Enum transientFrictionModelEnum
+        FixedSteady = 0
+        TV_Simple = 1
+        TV_Brunone = 2
+    End Enum
+
     Public Structure TransientControlStyle
         Dim StartTime As Single
         Dim StopTime As Single
@@ -344,6 +373,77 @@ Partial Module COMPDATA
         Dim VoidFractionReferencePressure As Single
         Dim VoidFractionReferencePressureUnits As String
         Dim VoidReferencePressurePSIA As Single
+        Dim TransientFrictionModel As transientFrictionModelEnum
+
+        'checkpoint variables
+        Dim CheckpointWriteAtEndOfRun As Boolean
+        Dim CheckpointOnErrorFileLimit As Integer
+        Dim CheckpointCreateAtTimeOpt As CheckpointDiagFreq
+        Dim CheckpointSpecifiedTime As Double
+        Dim CheckpointSpecifiedTimeUnits As String
+        Dim CheckpointCreateAtStepOpt As CheckpointDiagFreq
+        Dim CheckpointSpecifiedStep As Integer
+        Dim CheckpointCreateAtPeriodicStepOpt As CheckpointDiagFreq
+        Dim CheckpointSpecifiedStepInterval As Integer
+        Dim CheckpointCreateForFinalStepsOpt As CheckpointDiagFreq
+        Dim CheckpointSpecifiedFinalStepCount As Integer
+
+
+        Friend Enum TransientControlParameterID
+            TransCtrlAnalysisType = 1
+            TransCtrlIDTimeDuration = 2
+            TransCtrlIDFiniteTankSettings = 3
+            TransCtrlIDCavitationSettings = 4
+            TransCtrlIDArtificialTransientSettings = 5
+            TransCtrlIDVariableResistance = 6
+            TransCtrlIDThreading = 7
+            TransCtrlIDAdvanced = 8
+            TransCtrlIDCheckpoint = 9
+
+        End Enum
+
+        ''' <summary>
+        ''' Only the fields listed here are copied. The checkpoint settings keep their current
+        ''' values.
+        ''' </summary>
+        Friend Sub CopyMeFrom(ByVal OtherTransientControl As TransientControlStyle)
+            'copy back members
+            Me.StartTime = OtherTransientControl.StartTime
+            Me.StopTime = OtherTransientControl.StopTime
+            Me.TimeUnits = OtherTransientControl.TimeUnits
+            Me.StartTimeSeconds = OtherTransientControl.StartTimeSeconds
+            Me.StopTimeSeconds = OtherTransientControl.StopTimeSeconds
+            Me.Frequency = OtherTransientControl.Frequency
+            Me.TotalTimeSteps = OtherTransientControl.TotalTimeSteps
+            Me.TimeStep = OtherTransientControl.TimeStep
+            Me.TimeStepUnits = OtherTransientControl.TimeStepUnits
+            Me.TimeStepSeconds = OtherTransientControl.TimeStepSeconds
+            Me.TimeFormat = OtherTransientControl.TimeFormat
+            Me.DifferenceMethod = OtherTransientControl.DifferenceMethod
+            Me.RelativeTolerance = OtherTransientControl.RelativeTolerance
+            Me.AbsoluteTolerance = OtherTransientControl.AbsoluteTolerance
+            Me.AbsoluteToleranceUnits = OtherTransientControl.AbsoluteToleranceUnits
+            Me.MaxIterations = OtherTransientControl.MaxIterations
+            Me.Relaxation = OtherTransientControl.Relaxation
+            Me.AbsoluteToleranceFt = OtherTransientControl.AbsoluteToleranceFt
+            Me.CavitationModel = OtherTransientControl.CavitationModel
+            Me.TransientFrictionModel = OtherTransientControl.TransientFrictionModel
+            Me.UseVariableResistance = OtherTransientControl.UseVariableResistance
+            Me.UseThreads = OtherTransientControl.UseThreads
+            Me.NumPipeCalcThreads = OtherTransientControl.NumPipeCalcThreads
+            Me.NumPipeTransientThreads = OtherTransientControl.NumPipeTransientThreads
+            Me.StopOnArtificialTransient = OtherTransientControl.StopOnArtificialTransient
+            Me.ArtificialTransientCriteria = OtherTransientControl.ArtificialTransientCriteria
+            Me.ArtificialTransientMinFlowCriteria = OtherTransientControl.ArtificialTransientMinFlowCriteria
+            Me.ArtificialTransientMinFlowCriteriaUnits = OtherTransientControl.ArtificialTransientMinFlowCriteriaUnits
+            Me.PSI = OtherTransientControl.PSI
+            Me.VoidFraction = OtherTransientControl.VoidFraction
+            Me.VoidFractionReferencePressure = OtherTransientControl.VoidFractionReferencePressure
+            Me.VoidFractionReferencePressureUnits = OtherTransientControl.VoidFractionReferencePressureUnits
+            Me.VoidReferencePressurePSIA = OtherTransientControl.VoidReferencePressurePSIA
+
+        End Sub
+
     End Structure
 
     Public Structure SectioningProperties

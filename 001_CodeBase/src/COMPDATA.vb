@@ -975,4 +975,10 @@ Partial Module COMPDATA
         Off = 0
     End Enum
 
+    ' What AddRawDataReference found for a raw data key: 0 (oldtype) when no data set has the key,
+    ' so the object no longer has variable data.
+    Public Enum RawDataChange
+        oldtype = 0
+    End Enum
+
 End Module

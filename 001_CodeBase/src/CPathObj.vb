@@ -37,6 +37,10 @@ Friend Class CPathObj
         ''' one.
         ''' </summary>
         pathtypeMax = pathtypeJalbeliaDLL
+        ''' <summary>
+        ''' The folder of the current user's files, as the root path type BuildFilePath takes.
+        ''' </summary>
+        pathtypeCurrentUserFile = PathsEnum.UserAppDataRoot
     End Enum
 
 #End Region ' Public Enumerations

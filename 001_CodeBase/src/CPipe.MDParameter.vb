@@ -11,7 +11,7 @@ Partial Friend Class CPipe
     Public Function GetMDParameterValue(ByVal AppNumber As Integer, ByVal ParameterIndex As Integer) As Object
         Dim Fields() As String
 
-        Fields = Split(BuildData(), ",")
+        Fields = Strings.Split(BuildData(), ",")
         If AppNumber < 1 Or AppNumber > Fields.Length Then Return ""
         Return Fields(AppNumber - 1)
     End Function

@@ -11,6 +11,10 @@ Friend Class CPipeType
     Public MSTSourceDBIndex As Integer
 
     Public MaterialName As String
+    ' Material geometries (MaterialGeometry), as GlobalMod.PipeGeomEnum.
+    Private Enum enumGeometry
+        CIRC = PipeGeomEnum.pipeGeomCylindrical
+    End Enum
     Public MaterialGeometry As Integer
     Public SizeName, Name As String
     Public ID As Single

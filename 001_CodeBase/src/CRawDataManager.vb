@@ -6,6 +6,10 @@ Friend Class CRawDataManager
 
     Private mvarNumRawDataSets As Integer
     Private mvarRawDataSet() As CRawDataSet
+    ''' <summary>
+    ''' Separator of the fields of a data set line (the set's name comes first).
+    ''' </summary>
+    Private Const STR_DATA As sepTypeEnum = sepTypeEnum.SepTypeComma
 
     Public Function IsObjectReferenced(ByRef SetKey As String, ByRef ObjTag As Integer) As Boolean
         ' In EXE_Mode a failing statement is skipped and execution continues, so results can be

@@ -602,6 +602,287 @@ Partial Friend Class CScenario
 
     End Sub
 
+    ''' <summary>
+    ''' Builds the scenario's settings structures (parent chain plus its own changes) once; the
+    ''' manager's ClearScenarioUDTsDoneFlags makes the next call build them again.
+    ''' </summary>
+    Private Sub EnsureScenarioUDTs()
+        If ScenarioUDTslDone Then Exit Sub
+        BuildScenarioUDTs(True)
+        ScenarioUDTslDone = True
+    End Sub
+
+    Public Function GetScenarioSysProps() As COMPDATA.SystemProperties
+        EnsureScenarioUDTs()
+        Return ScenarioSysProps
+    End Function
+
+    Public Function GetScenarioTransientControl() As COMPDATA.TransientControlStyle
+        EnsureScenarioUDTs()
+        Return ScenarioTransientControlData
+    End Function
+
+    Public Function GetScenarioSolutionControl() As COMPDATA.SolutionInfo
+        EnsureScenarioUDTs()
+        Return mvarScenarioSolutionCtrl
+    End Function
+
+    ''' <summary>
+    ''' The analysis type stored with the scenario (GlobalMod.analysisTypeEnum value).
+    ''' </summary>
+    Public Function GetScenarioAnalysisType() As Integer
+        Return ScenarioAnalysisType
+    End Function
+
+    ''' <summary>
+    ''' Sets one group of the steady solution control in SolutionData back to the parent
+    ''' scenario's values: 1 tolerances, 2 relaxation, 3 maximum iterations, 4 temperature and
+    ''' pressure limits, 5 solution method, 6 balances and history, 7 advanced, 0 all of them.
+    ''' </summary>
+    Public Sub SetSettingsSameAsParent(ByVal SettingsGroup As Integer)
+
+        If SettingsGroup = 0 Then
+            SolutionData = mvarParentSolutionCtrl
+            Exit Sub
+        End If
+
+        With mvarParentSolutionCtrl
+            Select Case SettingsGroup
+                Case 1
+                    SolutionData.PressureType = .PressureType
+                    SolutionData.AbsPressureType = .AbsPressureType
+                    SolutionData.AbsPressure = .AbsPressure
+                    SolutionData.PressureUnits = .PressureUnits
+                    SolutionData.RelPressure = .RelPressure
+                    SolutionData.UseExhaustivePressureTolerance = .UseExhaustivePressureTolerance
+                    SolutionData.TemperatureEnthalpyType = .TemperatureEnthalpyType
+                    SolutionData.AbsTemperatureEnthalpy = .AbsTemperatureEnthalpy
+                    SolutionData.TemperatureEnthalpyUnits = .TemperatureEnthalpyUnits
+                    SolutionData.RelTemperatureEnthalpy = .RelTemperatureEnthalpy
+                    SolutionData.FlowType = .FlowType
+                    SolutionData.AbsFlowType = .AbsFlowType
+                    SolutionData.AbsFlow = .AbsFlow
+                    SolutionData.FlowUnits = .FlowUnits
+                    SolutionData.RelFlow = .RelFlow
+                    SolutionData.ConcentrationType = .ConcentrationType
+                    SolutionData.AbsConcentration = .AbsConcentration
+                    SolutionData.ConcentrationUnits = .ConcentrationUnits
+                    SolutionData.RelConcentration = .RelConcentration
+                Case 2
+                    SolutionData.RelaxationType = .RelaxationType
+                    SolutionData.FlowRelaxation = .FlowRelaxation
+                    SolutionData.PressureRelaxation = .PressureRelaxation
+                    SolutionData.ResistanceRelaxation = .ResistanceRelaxation
+                    SolutionData.UseAutoRelaxWhenFixed = .UseAutoRelaxWhenFixed
+                Case 3
+                    SolutionData.MaxIterations = .MaxIterations
+                    SolutionData.Max_Local_Iterations = .Max_Local_Iterations
+                    SolutionData.MaxLocalIterationRetries = .MaxLocalIterationRetries
+                    SolutionData.SolverNonProgressIterations = .SolverNonProgressIterations
+                Case 4
+                    SolutionData.MaxTemperatureLimit = .MaxTemperatureLimit
+                    SolutionData.MinTemperatureLimit = .MinTemperatureLimit
+                    SolutionData.MaxMinTemperatureLimitUnits = .MaxMinTemperatureLimitUnits
+                    SolutionData.MaxPressureLimit = .MaxPressureLimit
+                    SolutionData.MinPressureLimit = .MinPressureLimit
+                    SolutionData.MaxMinPressureLimitUnits = .MaxMinPressureLimitUnits
+                Case 5
+                    SolutionData.SolutionMethod = .SolutionMethod
+                    SolutionData.LengthSegmentUnits = .LengthSegmentUnits
+                    SolutionData.LengthSegments = .LengthSegments
+                    SolutionData.MachSize = .MachSize
+                    SolutionData.IsothermalTemperature = .IsothermalTemperature
+                    SolutionData.IsothermalTemperatureUnits = .IsothermalTemperatureUnits
+                    SolutionData.IsothermalTemperatureDegR = .IsothermalTemperatureDegR
+                    SolutionData.UsePipeIsothermalWhenAvailable = .UsePipeIsothermalWhenAvailable
+                    SolutionData.UseLumpedMethodToInitialize = .UseLumpedMethodToInitialize
+                    SolutionData.NumInternalSectionsForSimpliedMethods = .NumInternalSectionsForSimpliedMethods
+                Case 6
+                    SolutionData.FlowBalance = .FlowBalance
+                    SolutionData.EnergyBalance = .EnergyBalance
+                    SolutionData.ConcentrationBalance = .ConcentrationBalance
+                    SolutionData.KeepHistory = .KeepHistory
+                Case 7
+                    SolutionData.ToleranceOnLocalIteration = .ToleranceOnLocalIteration
+                    SolutionData.MatrixMethod = .MatrixMethod
+                    SolutionData.GSRelax = .GSRelax
+                    SolutionData.MaxIterBetweenFlowChangeLowering = .MaxIterBetweenFlowChangeLowering
+                    SolutionData.VsmMultiplier = .VsmMultiplier
+                    SolutionData.NumPipeThermSections = .NumPipeThermSections
+                    SolutionData.NumHEXThermSections = .NumHEXThermSections
+                    SolutionData.CheckRelaxResistance = .CheckRelaxResistance
+                    SolutionData.ResistanceTol = .ResistanceTol
+                    SolutionData.DisableEnthalpyMatchLogic = .DisableEnthalpyMatchLogic
+                    SolutionData.UseImprovedStagStaticMethod = .UseImprovedStagStaticMethod
+                    SolutionData.PressureMinAllowed = .PressureMinAllowed
+            End Select
+        End With
+
+    End Sub
+
+    ''' <summary>
+    ''' The 16 visual report show options as one comma-separated line, in the order the model
+    ''' file's "VRShowOptions" line holds them (fields 1 to 4 are not used and written as 0).
+    ''' </summary>
+    Public Function BuildFullVRShowString(ByRef VRData As GRAPHICS.VisualPrefInfo) As String
+        With VRData
+            BuildFullVRShowString = "0,0,0,0," & ToSTR(.ShowTitle) & "," & ToSTR(.ShowFilename) & "," & ToSTR(.ShowComment) & "," &
+                ToSTR(.ShowUnits) & "," & ToSTR(.ShowOnFirstPipe) & "," & ToSTR(.UseClosedSymbols) & "," & ToSTR(.UseClosedStyle) & "," &
+                ToSTR(.ShowBackgroundPicture) & "," & ToSTR(.ShowGrid) & "," & ToSTR(.ShowScenarioName) & "," & ToSTR(.ShowTime) & "," &
+                ToSTR(.VRShowLinkedPipes)
+        End With
+    End Function
+
+    ''' <summary>
+    ''' Applies the visual report lines of the scenario at ScenarioIndex (0 = this one) over
+    ''' LocalVRDataUDT, which holds the values inherited so far.
+    ''' </summary>
+    Private Sub BuildVRControl(ByRef ScenarioIndex As Integer, ByRef LocalVRDataUDT As GRAPHICS.VisualPrefInfo, ByRef ErrLocation As String)
+        Dim ParentShowString As String
+
+        If EXE_Mode Then On Error Resume Next
+
+        ParentShowString = BuildFullVRShowString(LocalVRDataUDT)
+        If ScenarioIndex = 0 Then
+            SendDataToReadMod(-2)
+        Else
+            ScenarioMgr.Scenario(ScenarioIndex).SendDataToReadMod(-2)
+        End If
+        IOFILES.BuildVRControlData(ScenarioIndex, LocalVRDataUDT, ParentShowString, ErrLocation)
+    End Sub
+
+    ''' <summary>
+    ''' Makes the scenario's database connections the connected databases: the program's own
+    ''' databases (1 to NumStaticDatabases) followed by a copy of each of the scenario's. Changed
+    ''' marks the model as changed (the connections were edited).
+    ''' </summary>
+    Public Sub SetUpDBConnections(ByVal Changed As Boolean)
+        Dim I As Integer
+
+        If EXE_Mode Then On Error Resume Next
+
+        NumDatabases = NumStaticDatabases
+        ReDim Preserve DatabaseObj(NumStaticDatabases + mvarNumScenarioDBConnects)
+        For I = 1 To mvarNumScenarioDBConnects
+            NumDatabases = NumDatabases + 1
+            DatabaseObj(NumDatabases) = New CDatabaseObject
+            DatabaseObj(NumDatabases).ParseDBInfo(ScenarioDBObjs(I).BuildDBString, "")
+        Next I
+        If Changed Then ModelSavedFlag = False
+    End Sub
+
+    ''' <summary>
+    ''' Takes the databases connected now (those after the program's own) as the connections this
+    ''' scenario inherits, as a new model's base scenario starts with them.
+    ''' </summary>
+    Public Sub InitializeParentDBConnects()
+        Dim I As Integer
+
+        If EXE_Mode Then On Error Resume Next
+
+        mvarNumParentDBConnects = System.Math.Max(NumDatabases - NumStaticDatabases, 0)
+        ReDim mvarParentDBObjs(mvarNumParentDBConnects)
+        For I = 1 To mvarNumParentDBConnects
+            mvarParentDBObjs(I) = New CDatabaseObject
+            mvarParentDBObjs(I).ParseDBInfo(DatabaseObj(NumStaticDatabases + I).BuildDBString, "")
+        Next I
+    End Sub
+
+    ''' <summary>
+    ''' Sets one part of the visual report options in VisualOutput back to the parent scenario's:
+    ''' 1 pipe parameters and 2 junction parameters (of list InOutType, 0 input, 1 output),
+    ''' 3 general display options, 6 colour maps, 7 title and legend locations, 8 everything.
+    ''' The display parameter parts (4 and 5) are per object and held by the objects themselves.
+    ''' </summary>
+    Public Sub SetVRDataSameAsParent(ByVal VROption As Integer, ByVal InOutType As Integer)
+        Dim i, j As Integer
+
+        If EXE_Mode Then On Error Resume Next
+
+        With mvarParentVRData
+            Select Case VROption
+                Case 8
+                    VisualOutput.CopyMeFrom(mvarParentVRData)
+                Case 1
+                    VisualOutput.VRParamFilter(InOutType) = .VRParamFilter(InOutType)
+                    VisualOutput.NumPipeParams(InOutType) = .NumPipeParams(InOutType)
+                    For j = 0 To System.Math.Min(UBound(.PipeParameters, 2), UBound(VisualOutput.PipeParameters, 2))
+                        VisualOutput.PipeParameters(InOutType, j) = .PipeParameters(InOutType, j)
+                        VisualOutput.PipeUnits(InOutType, j) = .PipeUnits(InOutType, j)
+                    Next j
+                Case 2
+                    VisualOutput.VRParamFilter(InOutType) = .VRParamFilter(InOutType)
+                    VisualOutput.NumJctParams(InOutType) = .NumJctParams(InOutType)
+                    For j = 0 To System.Math.Min(UBound(.JctParameters, 2), UBound(VisualOutput.JctParameters, 2))
+                        VisualOutput.JctParameters(InOutType, j) = .JctParameters(InOutType, j)
+                        VisualOutput.JctUnits(InOutType, j) = .JctUnits(InOutType, j)
+                    Next j
+                Case 3
+                    VisualOutput.ShowTitle = .ShowTitle
+                    VisualOutput.ShowFilename = .ShowFilename
+                    VisualOutput.ShowScenarioName = .ShowScenarioName
+                    VisualOutput.ShowComment = .ShowComment
+                    VisualOutput.ShowTime = .ShowTime
+                    VisualOutput.Font = .Font
+                    VisualOutput.TitleFont = .TitleFont
+                    VisualOutput.LegendFont = .LegendFont
+                    VisualOutput.ShowUnits = .ShowUnits
+                    VisualOutput.ShowOnFirstPipe = .ShowOnFirstPipe
+                    VisualOutput.UseClosedSymbols = .UseClosedSymbols
+                    VisualOutput.UseClosedStyle = .UseClosedStyle
+                    VisualOutput.VRShowLinkedPipes = .VRShowLinkedPipes
+                    VisualOutput.Digits = .Digits
+                    VisualOutput.ShowBackgroundPicture = .ShowBackgroundPicture
+                    VisualOutput.VRBackColor = .VRBackColor
+                    VisualOutput.ShowGrid = .ShowGrid
+                    VisualOutput.AutoRefresh = .AutoRefresh
+                Case 6
+                    VisualOutput.VRColorMapOptions = .VRColorMapOptions
+                    VisualOutput.VRColorMaps = CType(.VRColorMaps.Clone, Integer())
+                    VisualOutput.VRColorMapParam = CType(.VRColorMapParam.Clone, Integer())
+                    VisualOutput.VRColorMapUnits = CType(.VRColorMapUnits.Clone, String())
+                    VisualOutput.VRColorMapAbs = CType(.VRColorMapAbs.Clone, Integer())
+                    VisualOutput.VRColorMapValue = CType(.VRColorMapValue.Clone, Single(,))
+                    VisualOutput.VRColorMapOper = CType(.VRColorMapOper.Clone, Integer(,))
+                    VisualOutput.VRColorMapColor = CType(.VRColorMapColor.Clone, Integer(,))
+                Case 7
+                    VisualOutput.VRTitleX = .VRTitleX
+                    VisualOutput.VRTitleY = .VRTitleY
+                    VisualOutput.VRLegendX = .VRLegendX
+                    VisualOutput.VRLegendY = .VRLegendY
+            End Select
+        End With
+
+    End Sub
+
+    ''' <summary>
+    ''' Checks that every junction taken from a component database (one with a custom name) finds
+    ''' its component among the connected databases' components (CustomJctObj). When some are
+    ''' missing the user is told which and asked whether to go on: -1 means the user cancelled, 0
+    ''' that loading goes on.
+    ''' </summary>
+    Private Function CheckCustomJctDBData() As Integer
+        Dim Known As New HashSet(Of String)(StringComparer.OrdinalIgnoreCase)
+        Dim Missing As New List(Of String)
+        Dim Key As String
+
+        For k As Integer = 1 To NumCustomJcts
+            If CustomJctObj(k) IsNot Nothing Then Known.Add(ToSTR(CustomJctObj(k).JctType) & "|" & Trim(CustomJctObj(k).CustomName))
+        Next k
+        For j As Integer = 1 To MaxJctIndex
+            If JctObj(j) Is Nothing Then Continue For
+            If EmptyString(JctObj(j).CustomName) OrElse Trim(JctObj(j).CustomName) = "None" Then Continue For
+            Key = ToSTR(JctObj(j).JctType) & "|" & Trim(JctObj(j).CustomName)
+            If Not Known.Contains(Key) AndAlso Not Missing.Contains(Trim(JctObj(j).CustomName)) Then Missing.Add(Trim(JctObj(j).CustomName))
+        Next j
+        If Missing.Count = 0 Or BatchMode Then Return 0
+
+        If MsgBox("These database components used in the model are not in the connected databases:" & vbCrLf & vbCrLf &
+                  String.Join(vbCrLf, Missing) & vbCrLf & vbCrLf & "The junctions keep their data. Continue loading?",
+                  MsgBoxStyle.Exclamation Or MsgBoxStyle.OkCancel, AFTAppName) = MsgBoxResult.Cancel Then Return -1
+        Return 0
+    End Function
+
     Private Shared Function CopyOf(Of T)(ByVal Source() As T) As T()
         If Source Is Nothing Then Return Nothing
         Return CType(Source.Clone, T())

@@ -623,5 +623,92 @@ Partial Friend Class CScenarioManager
 			End If
 		End If
 	End Function
+	''' <summary>
+	''' One counted list of an object's cost data in a scenario string: the cost databases used
+	''' (IsNameList, one name an entry), or the cost multipliers and maximum cost groups (entries of
+	''' FieldsPerEntry fields, the first the cost type; HasUnits lists carry a units field after the
+	''' count, always for pipes (ObjType 2), for junctions (ObjType 1) only when the count is
+	''' above 0). A junction string of data version below 2 (ScenarioVersion / ParentVersion) has
+	''' no such list, which counts as no list given.
+	''' The list is taken whole: ActionType 2 and 3 write an empty count (and units) when the
+	''' scenario's list equals the parent's, else the scenario's list; ActionType 1 and 4 write the
+	''' scenario's list when its count is given, else the parent's. Both strings' pointers are left
+	''' after their lists.
+	''' </summary>
+	Private Sub CompareAddDeleteData(ByVal ActionType As Integer, ByVal ObjType As Integer, ByVal IsNameList As Boolean, ByVal HasUnits As Boolean, ByVal FieldsPerEntry As Integer, ByRef DataString As String, ByRef ScenarioPos As Integer, ByVal ScenarioString As String, ByRef ParentPos As Integer, ByVal ParentString As String, ByVal SepType As Integer, ByRef DataOrigin As datasourceEnum, ByVal ScenarioName As String, ByVal ScenarioVersion As Integer, ByVal ParentVersion As Integer)
+
+		Dim ScenarioList As List(Of String)
+		Dim ParentList As List(Of String)
+		Dim UseScenario As Boolean
+		Dim ListsEqual As Boolean
+
+		If FieldsPerEntry < 1 Or IsNameList Then FieldsPerEntry = 1
+		ScenarioList = ReadCountedList(ObjType, HasUnits, FieldsPerEntry, ScenarioPos, ScenarioString, SepType, ScenarioVersion)
+		ParentList = ReadCountedList(ObjType, HasUnits, FieldsPerEntry, ParentPos, ParentString, SepType, ParentVersion)
+
+		Select Case ActionType
+			Case 2, 3
+				ListsEqual = (Not ScenarioList Is Nothing) And (Not ParentList Is Nothing)
+				If ListsEqual Then ListsEqual = (String.Join(",", ScenarioList) = String.Join(",", ParentList))
+				If ListsEqual Or ScenarioList Is Nothing Then
+					DataString = DataString & ","
+					If HasUnits And ObjType = 2 Then DataString = DataString & ","
+					Exit Sub
+				End If
+				UseScenario = True
+			Case Else
+				UseScenario = Not ScenarioList Is Nothing
+		End Select
+
+		If UseScenario Then
+			DataOrigin = datasourceEnum.datasourceScenario
+			WriteCountedList(ObjType, HasUnits, FieldsPerEntry, ScenarioList, DataString)
+		Else
+			WriteCountedList(ObjType, HasUnits, FieldsPerEntry, ParentList, DataString)
+		End If
+
+	End Sub
+
+	''' <summary>
+	''' Reads a counted list as CompareAddDeleteData describes it. The result holds the units (when
+	''' the list has them) followed by the entries' fields; Nothing when the count field is empty.
+	''' </summary>
+	Private Function ReadCountedList(ByVal ObjType As Integer, ByVal HasUnits As Boolean, ByVal FieldsPerEntry As Integer, ByRef Pos As Integer, ByVal DataString As String, ByVal SepType As Integer, ByVal DataVersion As Integer) As List(Of String)
+		Dim Field As String = ""
+		Dim Flag As Integer
+		Dim Count As Integer
+		Dim Result As New List(Of String)
+
+		If ObjType = 1 And DataVersion < 2 Then Return Nothing
+
+		GetStringData(DataString, Pos, SepType, Field, Flag, True)
+		If Flag <> 0 Or Len(Trim(Field)) = 0 Then
+			If HasUnits And ObjType = 2 Then GetStringData(DataString, Pos, SepType, Field, Flag, True)
+			Return Nothing
+		End If
+		Count = System.Math.Max(CommonNumbers.CInteger(Field, False), 0)
+		Result.Add(ToSTR(Count))
+		If HasUnits And (ObjType = 2 Or Count > 0) Then
+			GetStringData(DataString, Pos, SepType, Field, Flag, True)
+			Result.Add(Field)
+		End If
+		For i As Integer = 1 To Count * FieldsPerEntry
+			GetStringData(DataString, Pos, SepType, Field, Flag, True)
+			Result.Add(Field)
+		Next i
+		Return Result
+	End Function
+
+	Private Sub WriteCountedList(ByVal ObjType As Integer, ByVal HasUnits As Boolean, ByVal FieldsPerEntry As Integer, ByVal List As List(Of String), ByRef DataString As String)
+		If List Is Nothing OrElse List.Count = 0 Then
+			DataString = DataString & ",0"
+			If HasUnits And ObjType = 2 Then DataString = DataString & ","
+			Exit Sub
+		End If
+		For Each Field As String In List
+			DataString = DataString & "," & Field
+		Next
+	End Sub
+
 #End Region
 End Class

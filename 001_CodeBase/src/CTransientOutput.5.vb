@@ -498,7 +498,7 @@ Partial Friend Class CTransientOutput
         Else
             If ASCIIFile = False Then
                 FileOpen(OutFileNum, localScenario.TransientOutputFileNameFullPath, OpenMode.Random,
-                         RecordLen:=RecordLength)
+                         RecordLength:=RecordLength)
             Else
                 ' ASCII files are opened read-only and shared.
                 FileOpen(OutFileNum, localScenario.TransientOutputFileNameFullPath, OpenMode.Input, _

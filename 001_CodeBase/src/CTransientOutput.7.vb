@@ -57,7 +57,7 @@ Partial Friend Class CTransientOutput
         If ReturnInBaseUnits Then
             GetMaxMinValueTime = MaxMinTime
         Else
-            GetMaxMinValueTime = UNITS.ConvertValue(ObjectType, MaxMinTime, Units, "None")
+            GetMaxMinValueTime = Global.CodeBase.UNITS.ConvertValue(ObjectType, MaxMinTime, Units, "None")
         End If
     End Function
 

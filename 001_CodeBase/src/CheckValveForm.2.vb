@@ -8,6 +8,8 @@ Imports C1.Win.C1List
 Partial Friend Class CheckValveForm
 
     Inherits System.Windows.Forms.Form
+    ' Set by the first disposing call of Dispose.
+    Private aa As Boolean
 
 #Region "Properties"
 

@@ -439,6 +439,33 @@ Partial Friend Class CheckValveForm
 		If HighlightOn Then Call ToggleHighlightTwice()
 	End Sub
 	
+	''' <summary>
+	''' The resistance curve loss model: the curve tabs and the Constants button are shown, the
+	''' loss box hidden, and the stored curve drawn. A user change (not a load) checks the
+	''' custom list and keeps only a polynomial or XY interpolation fit.
+	''' </summary>
+	Private Sub OPT_Loss_ResistanceCurve_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OPT_Loss_ResistanceCurve.CheckedChanged
+	    If EXE_Mode Then On Error Resume Next
+	    If Not OPT_Loss_ResistanceCurve.Checked Then Exit Sub
+
+	    If Not LoadFlag Then
+	        ChkCustomVal(CMB_CustomList)
+	        If FormJctObj.SpecificJunctionType.CurveFitType < curvefittypeEnums.curvefittypePolynomial Or FormJctObj.SpecificJunctionType.CurveFitType > curvefittypeEnums.curvefittypeXYInterpolation Then FormJctObj.SpecificJunctionType.CurveFitType = curvefittypeEnums.curvefittypePolynomial
+	    End If
+
+	    TAB_Curve.Visible = True
+	    TAB_Curve_Graph.TabVisible = True
+	    LossControlArrangement(Me, 1)
+	    DisplaySpecWinCurveData(Me, FormJctObj, 0)
+
+	    With BTN_Constants
+	        If .Visible And .Enabled And Not LoadFlag Then .Focus() : ButtonFlash(True)
+	    End With
+
+	    If HighlightOn = -1 Then Call ToggleHighlightTwice()
+
+	End Sub
+
 	Private Sub OPT_Loss_Cv_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OPT_Loss_Cv.CheckedChanged
 		If EXE_Mode Then On Error Resume Next
 		If LoadFlag Then

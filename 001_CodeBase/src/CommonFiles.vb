@@ -26,4 +26,13 @@ Partial Module CommonFiles
         Return FileName.Substring(0, KeepStart) & "..." & FileName.Substring(Cut)
     End Function
 
+    ' The text with the characters a file name may not hold taken out.
+    Friend Function ReturnValid(ByVal FileName As String) As String
+        If FileName Is Nothing Then Return ""
+        For Each Ch As Char In System.IO.Path.GetInvalidFileNameChars()
+            FileName = FileName.Replace(Ch.ToString(), "")
+        Next
+        Return FileName
+    End Function
+
 End Module

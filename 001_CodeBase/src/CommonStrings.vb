@@ -294,4 +294,62 @@ Partial Module CommonStrings
         BaseDownstreamPipeReduced = BaseAreaTypeEnum.baseareaDownstreamReduced
     End Enum
 
+    ' True when the fields of the comma-separated DataString after the separator at or after
+    ' position StartPos are all empty: a scenario record that holds nothing of its own.
+    Friend Function AreAllFieldsNull(ByVal DataString As String, ByVal StartPos As Integer) As Boolean
+        Dim SepPos As Integer
+        If String.IsNullOrEmpty(DataString) Then Return True
+        SepPos = InStr(System.Math.Max(StartPos, 1), DataString, ",")
+        If SepPos = 0 Then Return True
+        Return Len(Trim(Replace(Mid(DataString, SepPos), ",", ""))) = 0
+    End Function
+
+    ' Notes are kept on one line: RemoveNotesCRLF writes each line break as LineBreakCode (Chr(21)
+    ' when none is given) and, with EncodeCommas, each comma as ChrW(20), so the notes fit in one
+    ' comma-separated field; AddNotesCRLF turns them back into lines.
+    Friend Function RemoveNotesCRLF(ByVal Notes As String, Optional ByVal LineBreakCode As String = "", Optional ByVal EncodeCommas As Boolean = False) As String
+        If Notes Is Nothing Then Return ""
+        If Len(LineBreakCode) = 0 Then LineBreakCode = Chr(21)
+        Notes = Notes.Replace(vbCrLf, LineBreakCode)
+        If EncodeCommas Then Notes = Notes.Replace(",", ChrW(20))
+        Return Notes
+    End Function
+
+    Friend Function AddNotesCRLF(ByVal Notes As String, Optional ByVal LineBreakCode As String = "", Optional ByVal EncodeCommas As Boolean = False) As String
+        If Notes Is Nothing Then Return ""
+        If Len(LineBreakCode) = 0 Then LineBreakCode = Chr(21)
+        Notes = Notes.Replace(LineBreakCode, vbCrLf)
+        If EncodeCommas Then Notes = Notes.Replace(ChrW(20), ",")
+        Return Notes
+    End Function
+
+    ' The text with its line breaks written as spaces, for one-line captions.
+    Friend Function Non_vbCrLf_String(ByVal InString As String) As String
+        If InString Is Nothing Then Return ""
+        Return InString.Replace(vbCrLf, " ").Replace(vbCr, " ").Replace(vbLf, " ")
+    End Function
+
+    ' The position (from 1) of the Nth occurrence of Character in InString, or 0.
+    Friend Function FindNthCharacterOccurrence(ByVal InString As String, ByVal Character As String, ByVal N As Integer) As Integer
+        Dim Position As Integer = 0
+        If String.IsNullOrEmpty(InString) OrElse String.IsNullOrEmpty(Character) Then Return 0
+        For i As Integer = 1 To N
+            Position = InStr(Position + 1, InString, Character, CompareMethod.Binary)
+            If Position = 0 Then Return 0
+        Next i
+        Return Position
+    End Function
+
+    ' The number a user typed, read past digit grouping, currency signs and spaces; 0 when it
+    ' holds none.
+    Friend Function ConvertToNumber(ByVal InString As String) As Double
+        Dim Digits As New System.Text.StringBuilder
+        If InString Is Nothing Then Return 0
+        For Each Ch As Char In InString
+            If Char.IsDigit(Ch) OrElse Ch = "."c OrElse Ch = "-"c OrElse Ch = "+"c OrElse Ch = "E"c OrElse Ch = "e"c Then Digits.Append(Ch)
+        Next
+        If Digits.Length = 0 Then Return 0
+        Return Val(Digits.ToString())
+    End Function
+
 End Module

@@ -160,7 +160,6 @@ Partial Module ComponentData
         Dim Relaxation As Single
         Dim AbsoluteToleranceFt As Single
         Dim CavitationModel As Integer
-        Dim TransientFrictionModel As transientFrictionModelEnum
         Dim UseThreads As Integer
         Dim NumPipeCalcThreads As Integer
         Dim NumPipeTransientThreads As Integer
@@ -174,32 +173,8 @@ Partial Module ComponentData
         Dim VoidFractionReferencePressureUnits As String
         Dim VoidReferencePressurePSIA As Single
 
-        'checkpoint variables
-        Dim CheckpointWriteAtEndOfRun As Boolean
-        Dim CheckpointOnErrorFileLimit As Integer
-        Dim CheckpointCreateAtTimeOpt As CheckpointDiagFreq
-        Dim CheckpointSpecifiedTime As Double
-        Dim CheckpointSpecifiedTimeUnits As String
-        Dim CheckpointCreateAtStepOpt As CheckpointDiagFreq
-        Dim CheckpointSpecifiedStep As Integer
-        Dim CheckpointCreateAtPeriodicStepOpt As CheckpointDiagFreq
-        Dim CheckpointSpecifiedStepInterval As Integer
-        Dim CheckpointCreateForFinalStepsOpt As CheckpointDiagFreq
-        Dim CheckpointSpecifiedFinalStepCount As Integer
 
 
-        Friend Enum TransientControlParameterID
-            TransCtrlAnalysisType = 1
-            TransCtrlIDTimeDuration = 2
-            TransCtrlIDFiniteTankSettings = 3
-            TransCtrlIDCavitationSettings = 4
-            TransCtrlIDArtificialTransientSettings = 5
-            TransCtrlIDVariableResistance = 6
-            TransCtrlIDThreading = 7
-            TransCtrlIDAdvanced = 8
-            TransCtrlIDCheckpoint = 9
-
-        End Enum
 
         Friend Function GetTransientControlParamDictionary() As Dictionary(Of Integer, String)
             Dim ParameterLookUp As New Dictionary(Of Integer, String)
@@ -348,46 +323,6 @@ Partial Module ComponentData
 
         End Function
 
-        ''' <summary>
-        ''' Only the fields listed here are copied. The checkpoint settings keep their current
-        ''' values.
-        ''' </summary>
-        Friend Sub CopyMeFrom(ByVal OtherTransientControl As TransientControlStyle)
-            'copy back members
-            Me.StartTime = OtherTransientControl.StartTime
-            Me.StopTime = OtherTransientControl.StopTime
-            Me.TimeUnits = OtherTransientControl.TimeUnits
-            Me.StartTimeSeconds = OtherTransientControl.StartTimeSeconds
-            Me.StopTimeSeconds = OtherTransientControl.StopTimeSeconds
-            Me.Frequency = OtherTransientControl.Frequency
-            Me.TotalTimeSteps = OtherTransientControl.TotalTimeSteps
-            Me.TimeStep = OtherTransientControl.TimeStep
-            Me.TimeStepUnits = OtherTransientControl.TimeStepUnits
-            Me.TimeStepSeconds = OtherTransientControl.TimeStepSeconds
-            Me.TimeFormat = OtherTransientControl.TimeFormat
-            Me.DifferenceMethod = OtherTransientControl.DifferenceMethod
-            Me.RelativeTolerance = OtherTransientControl.RelativeTolerance
-            Me.AbsoluteTolerance = OtherTransientControl.AbsoluteTolerance
-            Me.AbsoluteToleranceUnits = OtherTransientControl.AbsoluteToleranceUnits
-            Me.MaxIterations = OtherTransientControl.MaxIterations
-            Me.Relaxation = OtherTransientControl.Relaxation
-            Me.AbsoluteToleranceFt = OtherTransientControl.AbsoluteToleranceFt
-            Me.CavitationModel = OtherTransientControl.CavitationModel
-            Me.TransientFrictionModel = OtherTransientControl.TransientFrictionModel
-            Me.UseThreads = OtherTransientControl.UseThreads
-            Me.NumPipeCalcThreads = OtherTransientControl.NumPipeCalcThreads
-            Me.NumPipeTransientThreads = OtherTransientControl.NumPipeTransientThreads
-            Me.StopOnArtificialTransient = OtherTransientControl.StopOnArtificialTransient
-            Me.ArtificialTransientCriteria = OtherTransientControl.ArtificialTransientCriteria
-            Me.ArtificialTransientMinFlowCriteria = OtherTransientControl.ArtificialTransientMinFlowCriteria
-            Me.ArtificialTransientMinFlowCriteriaUnits = OtherTransientControl.ArtificialTransientMinFlowCriteriaUnits
-            Me.PSI = OtherTransientControl.PSI
-            Me.VoidFraction = OtherTransientControl.VoidFraction
-            Me.VoidFractionReferencePressure = OtherTransientControl.VoidFractionReferencePressure
-            Me.VoidFractionReferencePressureUnits = OtherTransientControl.VoidFractionReferencePressureUnits
-            Me.VoidReferencePressurePSIA = OtherTransientControl.VoidReferencePressurePSIA
-
-        End Sub
 
     End Structure
 

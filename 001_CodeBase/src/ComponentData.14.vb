@@ -6,12 +6,6 @@ Imports DevExpress.Spreadsheet
 
 Partial Module ComponentData
 
-    Enum CheckpointDiagFreq As Integer
-        [Always] = 0
-        [OnError] = 1
-        Never = 2
-    End Enum
-
     ''' <summary>
     ''' Pipe and junction codes share numbers; 1 is both prmPipeDesignFctAddLoss and
     ''' prmJctCommElevIn. A code therefore names a parameter only together with the kind of object

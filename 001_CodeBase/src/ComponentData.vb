@@ -141,19 +141,6 @@ Partial Module ComponentData
     '   resulting in an unhandled exception.
 
     '*****************************************************************************************************************************
-    'This function returns a string corresponding to the chosen enum value, for use as a label.
-    Public Function Text(ByVal CheckpointDiagFreq As CheckpointDiagFreq)
-        ' An enum value not listed falls through and returns Nothing, since the function has no
-        ' return type and no final Return.
-        Select Case CheckpointDiagFreq
-            Case CheckpointDiagFreq.Always
-                Return "Always"
-            Case CheckpointDiagFreq.OnError
-                Return "On Simulation-Ending Error"
-            Case CheckpointDiagFreq.Never
-                Return "Never"
-        End Select
-    End Function
 
     'Annotation Handling-    
     Friend AnnotationMgr As AnnotationMgr_Cls = New AnnotationMgr_Cls

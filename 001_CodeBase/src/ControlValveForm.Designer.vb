@@ -1,5 +1,7 @@
 Partial Class ControlValveForm
     Inherits System.Windows.Forms.Form
+    ' Set by the first disposing call of Dispose.
+    Private ab As Boolean
 
     Public Sub New()
         InitializeComponent()

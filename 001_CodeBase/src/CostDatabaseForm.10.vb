@@ -16,10 +16,6 @@ Partial Friend Class CostDatabaseForm
 
     'The Cost Database
 
-#Region "Material Costs"
-    Private ReadOnly MaterialCostHeaders()() As String
-
-#End Region
 
 #Region "Controls"
 #End Region

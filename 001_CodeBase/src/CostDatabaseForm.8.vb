@@ -221,7 +221,7 @@ Partial Friend Class CostDatabaseForm
             ErrStr = ""
         End If
         i = CInteger(Source, False)
-        Call ClearOptions(FRM_TabFolder_0)
+        Call ClearOptions(_FRM_TabFolder_0)
         If i = CDatabaseObject.costtypeEnum.costtypeNonMonetary Then
             OPT_CostType_NonMonetary.Checked = True
         Else
@@ -517,7 +517,7 @@ Partial Friend Class CostDatabaseForm
             ErrStr = ""
         End If
         i = CInteger(Source, False)
-        Call ClearOptions(FRM_TabFolder_0)
+        Call ClearOptions(_FRM_TabFolder_0)
         If i = CDatabaseObject.costtypeEnum.costtypeNonMonetary Then
             OPT_CostType_NonMonetary.Checked = True
         Else

@@ -79,7 +79,7 @@ Partial Friend Class CreateMixtureForm
                 For i = 1 To .CPNumFluidsInMixture
                     ' Names go through RemoveFluidComma here and AddFluidComma on import. The two
                     ' must stay paired for names to round-trip through the comma-separated line.
-                    PrintString = PrintString & "," & RemoveFluidComma(.CPMixture(i).Fluidname, "", True) & "," & .CPMixture(i).Fluid_IR & "," & .CPMixture(i).MixtureFraction
+                    PrintString = PrintString & "," & RemoveFluidComma(.CPMixture(i).Fluidname, "", True) & "," & .CPMixture(i).FluidIR & "," & .CPMixture(i).MixtureFraction
                 Next i
             End With
 
@@ -175,7 +175,7 @@ Partial Friend Class CreateMixtureForm
                 GRD_Data.set_TextMatrix(i, 2, ToSTR(Fraction * 100))
                 With TempMixFluid
                     .AddMixtureItem()
-                    .CPMixture(.CPNumFluidsInMixture).Fluid_IR = FluidIR
+                    .CPMixture(.CPNumFluidsInMixture).FluidIR = FluidIR
                     .CPMixture(.CPNumFluidsInMixture).Fluidname = FluidName
                     .CPMixture(.CPNumFluidsInMixture).MixtureFraction = Fraction
                 End With
@@ -569,7 +569,7 @@ Partial Friend Class CreateMixtureForm
                 .AddMixtureItem()
                 ' The IR comes from the selected list item's Tag, and the fraction is stored as a
                 ' 0–1 value, for example 25 becomes 0.25.
-                .CPMixture(.CPNumFluidsInMixture).Fluid_IR = SysPropGetIR(CStr(LVW_AvailableFluids.SelectedItems.Item(0).Tag)) 'NOTE THIS CAN BE INCLUDED IN FLUID FRACTION
+                .CPMixture(.CPNumFluidsInMixture).FluidIR = SysPropGetIR(CStr(LVW_AvailableFluids.SelectedItems.Item(0).Tag)) 'NOTE THIS CAN BE INCLUDED IN FLUID FRACTION
                 .CPMixture(.CPNumFluidsInMixture).Fluidname = FluidName
                 .CPMixture(.CPNumFluidsInMixture).MixtureFraction = CommonNumbers.CSingle(CMB_Fraction.Text, False, False) / 100
             End With
@@ -722,7 +722,7 @@ Partial Friend Class CreateMixtureForm
                 ' The child key is MixKey(2, n) followed by the component IR. SetupEditMixtures
                 ' reads the IR back from this key through SysPropGetIR, so the two must stay in
                 ' step.
-                linestring = MixKey(2, (MyMixtureNumber)) & ToSTR(.CPMixture(i).Fluid_IR)
+                linestring = MixKey(2, (MyMixtureNumber)) & ToSTR(.CPMixture(i).FluidIR)
 
                 Dim TmpNode As TreeNode
                 TmpNode = mixknode.Nodes.Add(linestring, mixstring)
@@ -947,7 +947,7 @@ Partial Friend Class CreateMixtureForm
         ParentNode = FORM_SystemProperties.TVW_ProjectFluids.Nodes.Item(FORM_SystemProperties.TVW_ProjectFluids.SelectedNode.Index)
 
         With TempMixFluid
-            .CPFluid_IR = 0
+            .CPFluidIR = 0
             .CPMixtureNumber = 1
 
             'ImixFluid is the NonMixture number of the fluid in the mixture
@@ -963,7 +963,7 @@ Partial Friend Class CreateMixtureForm
 
                 .CPMixture(ImixFluid).Fluidname = RemoveEndParentheticalString(ParentNode.Nodes.Item(j).Text)
                 'fluid IR in not stored in mixture number list....in string
-                .CPMixture(ImixFluid).Fluid_IR = SysPropGetIR(ParentNode.Nodes.Item(j).Name)
+                .CPMixture(ImixFluid).FluidIR = SysPropGetIR(ParentNode.Nodes.Item(j).Name)
                 ' The fraction is read from the node Tag as a 0–1 value and shown in the grid
                 ' multiplied by 100.
                 .CPMixture(ImixFluid).MixtureFraction = CommonNumbers.CSingle(CStr(ParentNode.Nodes.Item(j).Tag), False, False)

@@ -201,6 +201,255 @@ Partial Friend Class CurveFitConfigurationForm
         Return s
 
     End Function
+    ''' <summary>
+    ''' Lays GRD_Data out for the column arrays: one column per data column, its name in the
+    ''' header row and hidden columns hidden; and shows the chart tabs of the charts defined
+    ''' (NumDataCharts), with their captions.
+    ''' </summary>
+    Private Sub ArrangeForm()
+        Dim Col As Integer
+        Dim ChartIndex As Integer
+
+        If EXE_Mode Then On Error Resume Next
+
+        With GRD_Data
+            If .Cols <> NumDataCols + 1 Then .Cols = NumDataCols + 1
+            For Col = 1 To NumDataCols
+                .TextMatrix(0, Col) = GetColDataTypeStringForCol(Col, False)
+                .ColHidden(Col) = (ColEditType(Col) = colEditTypeEnum.colEditHidden)
+            Next Col
+        End With
+
+        For ChartIndex = 0 To TAB_Data.TabPages.Count - 1 - FirstTabIndexForCharts
+            With TAB_Data.TabPages.Item(FirstTabIndexForCharts + ChartIndex)
+                If ChartIndex < NumDataCharts Then
+                    .TabVisible = True
+                    .Text = DataChartDefinition(ChartIndex).TabCaption
+                Else
+                    .TabVisible = False
+                End If
+            End With
+        Next ChartIndex
+
+    End Sub
+
+    ''' <summary>
+    ''' Tints the data cells of the optional columns, so they read as not required; the other
+    ''' data columns keep the window colour.
+    ''' </summary>
+    Private Sub ColorDataGridOptionalColumns()
+        Dim Col As Integer
+
+        If EXE_Mode Then On Error Resume Next
+
+        With GRD_Data
+            If .Rows <= FirstDataRowOffset + 1 Then Exit Sub
+            For Col = 1 To NumDataCols
+                If ColEditType(Col) = colEditTypeEnum.colEditOptional Then
+                    .Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpBackColor, FirstDataRowOffset + 1, Col, .Rows - 1, Col) = System.Drawing.Color.LightYellow
+                Else
+                    .Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpBackColor, FirstDataRowOffset + 1, Col, .Rows - 1, Col) = System.Drawing.SystemColors.Window
+                End If
+            Next Col
+        End With
+
+    End Sub
+
+    ''' <summary>
+    ''' Shows the curve fit constants of every fitted column in GRD_Constants: a caption row with
+    ''' the column name, then one row per constant (a, b, c, ...). A constant row's RowData is
+    ''' column * 100 + constant index, which GRD_Constants_ValidateEdit writes back; caption rows
+    ''' carry 0.
+    ''' </summary>
+    Private Sub DisplayConstants()
+        Dim Col As Integer
+        Dim ConstIndex As Integer
+        Dim Row As Integer
+
+        If EXE_Mode Then On Error Resume Next
+
+        With GRD_Constants
+            .Rows = 1
+            .Cols = 2
+            .TextMatrix(0, 0) = "Constant"
+            .TextMatrix(0, 1) = "Value"
+            For Col = 1 To NumDataCols
+                If ColDependantType(Col) = colDependantTypeEnum.colDependantY Then
+                    With ColCurveFitConstants(Col)
+                        If .NumConstants > 0 And .CurveFitType <> curvefittypeEnums.curvefittypeXYInterpolation Then
+                            Row = GRD_Constants.Rows
+                            GRD_Constants.Rows = Row + .NumConstants + 1
+                            GRD_Constants.TextMatrix(Row, 0) = GetColDataTypeStringForCol(Col, False)
+                            GRD_Constants.TextMatrix(Row, 1) = ""
+                            GRD_Constants.RowData(Row) = 0
+                            For ConstIndex = 0 To .NumConstants - 1
+                                GRD_Constants.TextMatrix(Row + 1 + ConstIndex, 0) = Chr(Asc("a") + ConstIndex)
+                                GRD_Constants.TextMatrix(Row + 1 + ConstIndex, 1) = CStr(.ConstVal(ConstIndex))
+                                GRD_Constants.RowData(Row + 1 + ConstIndex) = Col * 100 + ConstIndex
+                            Next ConstIndex
+                        End If
+                    End With
+                End If
+            Next Col
+        End With
+
+    End Sub
+
+    ''' <summary>
+    ''' Empties the data rows of the table named (the data grid or a pressure grid of the fluid
+    ''' property tables); header rows stay.
+    ''' </summary>
+    Private Sub ClearGrid(ByVal LocalEditGrid As EditGridEnum)
+        Dim Grid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
+        Dim FirstRow As Integer
+
+        If EXE_Mode Then On Error Resume Next
+
+        Select Case LocalEditGrid
+            Case EditGridEnum.editgridPressDensity
+                Grid = GRD_PressDensity
+                FirstRow = 1
+            Case EditGridEnum.editgridPressEnthalpy
+                Grid = GRD_PressEnthalpy
+                FirstRow = 1
+            Case Else
+                Grid = GRD_Data
+                FirstRow = FirstDataRowOffset + 1
+        End Select
+
+        With Grid
+            If .Rows > FirstRow And .Cols > 1 Then
+                .Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpText, FirstRow, 1, .Rows - 1, .Cols - 1) = ""
+            End If
+        End With
+
+    End Sub
+
+    ''' <summary>
+    ''' Reads the points of column YCol against column XCol from the data rows of GRD_Data into
+    ''' X(1 To NumPoints) and Y(1 To NumPoints); rows without a number in both are skipped. With
+    ''' UseLog the base-10 logarithms are returned, and rows not above zero are skipped.
+    ''' </summary>
+    Private Sub LoadDataFromGrid(ByVal XCol As Integer, ByVal YCol As Integer, ByRef NumPoints As Integer, ByRef X() As Single, ByRef Y() As Single, ByVal UseLog As Boolean)
+        Dim Row As Integer
+        Dim XValue As Single
+        Dim YValue As Single
+
+        NumPoints = 0
+        ReDim X(0)
+        ReDim Y(0)
+
+        With GRD_Data
+            For Row = FirstDataRowOffset + 1 To .Rows - 1
+                If IsNumeric(.TextMatrix(Row, XCol)) And IsNumeric(.TextMatrix(Row, YCol)) Then
+                    XValue = CommonNumbers.CSingle(.TextMatrix(Row, XCol), False, False)
+                    YValue = CommonNumbers.CSingle(.TextMatrix(Row, YCol), False, False)
+                    If Not UseLog Or (XValue > 0 And YValue > 0) Then
+                        NumPoints = NumPoints + 1
+                        ReDim Preserve X(NumPoints)
+                        ReDim Preserve Y(NumPoints)
+                        If UseLog Then
+                            X(NumPoints) = CSng(System.Math.Log10(XValue))
+                            Y(NumPoints) = CSng(System.Math.Log10(YValue))
+                        Else
+                            X(NumPoints) = XValue
+                            Y(NumPoints) = YValue
+                        End If
+                    End If
+                End If
+            Next Row
+        End With
+
+    End Sub
+
+    ''' <summary>
+    ''' Enables or disables the data and graph tabs; they are disabled while no pump
+    ''' configuration is current.
+    ''' </summary>
+    Private Sub EnableTabs(ByVal State As Boolean)
+        Dim TabIndex As Integer
+
+        If EXE_Mode Then On Error Resume Next
+
+        For TabIndex = 0 To TAB_Data.TabPages.Count - 1
+            TAB_Data.TabPages.Item(TabIndex).Enabled = State
+        Next TabIndex
+
+    End Sub
+
+    ''' <summary>
+    ''' Empties the form's configuration fields: the name, the data grid, the curve fit
+    ''' constants and the graphs.
+    ''' </summary>
+    Private Sub ClearPumpConfig()
+        Dim Col As Integer
+        Dim ConstIndex As Integer
+
+        If EXE_Mode Then On Error Resume Next
+
+        TXT_ConfigName.Text = ""
+        ClearGrid(EditGridEnum.editgridData)
+        For Col = 1 To NumDataCols
+            With ColCurveFitConstants(Col)
+                .NumConstants = 0
+                If .ConstVal IsNot Nothing Then
+                    For ConstIndex = 0 To UBound(.ConstVal)
+                        .ConstVal(ConstIndex) = 0
+                    Next ConstIndex
+                End If
+            End With
+        Next Col
+        DisplayConstants()
+        ClearGraphs()
+
+    End Sub
+
+    ''' <summary>
+    ''' Lists the pump configurations in TVW_PumpConfigs under one root node; a configuration
+    ''' node's Tag is its index, which TVW_PumpConfigs_ClickEvent reads.
+    ''' </summary>
+    Private Sub BuildConfigTree()
+        Dim Root As System.Windows.Forms.TreeNode
+        Dim ConfigNode As System.Windows.Forms.TreeNode
+        Dim ConfigIndex As Integer
+
+        If EXE_Mode Then On Error Resume Next
+
+        With TVW_PumpConfigs
+            .BeginUpdate()
+            .Nodes.Clear()
+            Root = .Nodes.Add("Configurations")
+            For ConfigIndex = 1 To mvarNumPumpConfigs
+                ConfigNode = Root.Nodes.Add(mvarPumpConfig(ConfigIndex).ConfigName)
+                ConfigNode.Tag = CStr(ConfigIndex)
+            Next ConfigIndex
+            Root.Expand()
+            .EndUpdate()
+        End With
+
+    End Sub
+
+    ''' <summary>
+    ''' Marks the current configuration's node in TVW_PumpConfigs (blue text); with SelectNode
+    ''' it is also selected, which loads that configuration.
+    ''' </summary>
+    Private Sub HighlightCurrentConfig(ByVal SelectNode As Boolean)
+        Dim ConfigNode As System.Windows.Forms.TreeNode
+
+        If EXE_Mode Then On Error Resume Next
+        If TVW_PumpConfigs.Nodes.Count = 0 Then Exit Sub
+
+        For Each ConfigNode In TVW_PumpConfigs.Nodes(0).Nodes
+            If CInt(ConfigNode.Tag) = mvarCurrentConfig Then
+                ConfigNode.ForeColor = System.Drawing.Color.Blue
+                If SelectNode And Not TVW_PumpConfigs.SelectedNode Is ConfigNode Then TVW_PumpConfigs.SelectedNode = ConfigNode
+            Else
+                ConfigNode.ForeColor = System.Drawing.SystemColors.WindowText
+            End If
+        Next ConfigNode
+
+    End Sub
+
     '---member function to get the grid column holding a data type
     Private Function GetGridColForDataType(ByVal CurveDataType As colDataTypeEnum) As Integer
         'returns the first data column of the grid whose data type matches;

@@ -1,5 +1,7 @@
 Partial Class CurveFitConfigurationForm
     Inherits System.Windows.Forms.Form
+    ' Set by the first disposing call of Dispose.
+    Private ComponentsDisposed As Boolean
 
     <System.Diagnostics.DebuggerNonUserCode()> _
     Public Sub New()

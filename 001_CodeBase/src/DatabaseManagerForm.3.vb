@@ -376,7 +376,7 @@ Partial Friend Class DatabaseManagerForm
 					' Add the child to the cost database list.
 					Call LST_CostDatabases.AFTListAdd(COMPDATA.DatabaseObj(COMPDATA.NumDatabases).Description, COMPDATA.NumDatabases)
 
-				Case CDatabaseObject.dbcategoryEnum.dbcategoryEnergy
+				Case CDatabaseObject.dbcategoryEnum.dbcategoryEnergyCost
 					' Add a energy-type node to the tree view.
 					Select Case .DBSourceType
 						Case CDatabaseObject.dbsourcetypeEnum.dbsourcetypeFile

@@ -83,7 +83,7 @@ Partial Friend Class DatabaseManagerForm
 			' Connecting a section of a cost database also connects the linked engineering field
 			' in the parent database. A field of 0 or less means there is no linked field, and a
 			' parent index of 0 means no parent was found; either one skips this step.
-			If lConnect = 1 And (DatabaseObj(DBIndex).DBCategory = dbcategoryEnum.dbcategoryCost Or DatabaseObj(DBIndex).DBCategory = dbcategoryEnum.dbcategoryGeneralCost) Then
+			If lConnect = 1 And (DatabaseObj(DBIndex).DBCategory = CDatabaseObject.dbcategoryEnum.dbcategoryCost Or DatabaseObj(DBIndex).DBCategory = CDatabaseObject.dbcategoryEnum.dbcategoryGeneralCost) Then
 				FieldRef = DatabaseObj(DBIndex).GetEngFieldFromCost(FieldRef)
 				If FieldRef > 0 Then
                     Db_Engineering = GetDBIndex(DatabaseObj(DBIndex).DBParentDesc)
@@ -172,11 +172,11 @@ Partial Friend Class DatabaseManagerForm
 		'Add master database nodes - these are the backbone nodes
 		For Index = 1 To NumDatabases
 			With DatabaseObj(Index)
-				If .DBCategory = dbcategoryEnum.dbcategoryEngineering Then
+				If .DBCategory = CDatabaseObject.dbcategoryEnum.dbcategoryEngineering Then
 					Select Case .DBSourceType
-						Case dbsourcetypeEnum.dbsourcetypeInternal
+						Case CDatabaseObject.dbsourcetypeEnum.dbsourcetypeInternal
 							nd1 = TVW_ConnectedDB.Nodes.Add(.FileName, .Description, 0, 0)
-						Case dbsourcetypeEnum.dbsourcetypeLocalUser
+						Case CDatabaseObject.dbsourcetypeEnum.dbsourcetypeLocalUser
 							nd1 = TVW_ConnectedDB.Nodes.Add(.FileName, .Description, 2, 2)
 						Case Else
 							nd1 = TVW_ConnectedDB.Nodes.Add(.FileName, .Description, 1, 1)
@@ -191,11 +191,11 @@ Partial Friend Class DatabaseManagerForm
 		If ShowFullCostInfo Then
 			For Index = 1 To NumDatabases
 				With DatabaseObj(Index)
-					If .DBCategory = dbcategoryEnum.dbcategoryCost Or .DBCategory = dbcategoryEnum.dbcategoryGeneralCost Then
+					If .DBCategory = CDatabaseObject.dbcategoryEnum.dbcategoryCost Or .DBCategory = CDatabaseObject.dbcategoryEnum.dbcategoryGeneralCost Then
 						Select Case .DBSourceType
-							Case dbsourcetypeEnum.dbsourcetypeInternal
+							Case CDatabaseObject.dbsourcetypeEnum.dbsourcetypeInternal
                                 nd1 = AddNodeToTreeView(Me.TVW_ConnectedDB, .DBParentFileName, .FileName, .Description, 3, Nothing)
-							Case dbsourcetypeEnum.dbsourcetypeLocalUser
+							Case CDatabaseObject.dbsourcetypeEnum.dbsourcetypeLocalUser
 								nd1 = AddNodeToTreeView(Me.TVW_ConnectedDB, .DBParentFileName, .FileName, .Description, 5, Nothing)
 							Case Else
 								nd1 = AddNodeToTreeView(Me.TVW_ConnectedDB, .DBParentFileName, .FileName, .Description, 4, Nothing)
@@ -213,7 +213,7 @@ Partial Friend Class DatabaseManagerForm
 			' still reset.
 			For Index = 1 To NumDatabases
 				With DatabaseObj(Index)
-					If .DBCategory = dbcategoryEnum.dbcategoryCost Or .DBCategory = dbcategoryEnum.dbcategoryGeneralCost Then
+					If .DBCategory = CDatabaseObject.dbcategoryEnum.dbcategoryCost Or .DBCategory = CDatabaseObject.dbcategoryEnum.dbcategoryGeneralCost Then
 						.InitTempFields()
 					End If
 				End With
@@ -223,11 +223,11 @@ Partial Friend Class DatabaseManagerForm
 		'Add energyCost database nodes
 		For Index = 1 To NumDatabases
 			With DatabaseObj(Index)
-				If .DBCategory = dbcategoryEnum.dbcategoryEnergyCost Then
+				If .DBCategory = CDatabaseObject.dbcategoryEnum.dbcategoryEnergyCost Then
 					Select Case .DBSourceType
-						Case dbsourcetypeEnum.dbsourcetypeInternal
+						Case CDatabaseObject.dbsourcetypeEnum.dbsourcetypeInternal
 							nd1 = TVW_ConnectedDB.Nodes.Add(.FileName, .Description, 7, 7)
-						Case dbsourcetypeEnum.dbsourcetypeLocalUser
+						Case CDatabaseObject.dbsourcetypeEnum.dbsourcetypeLocalUser
 							nd1 = TVW_ConnectedDB.Nodes.Add(.FileName, .Description, 9, 9)
 						Case Else
 							nd1 = TVW_ConnectedDB.Nodes.Add(.FileName, .Description, 8, 8)

@@ -816,16 +816,16 @@ Partial Class DesignAlertMgrFrm
     Friend WithEvents TVW_ExistingDAs As System.Windows.Forms.TreeView
     Friend WithEvents FRM_EditDA As System.Windows.Forms.GroupBox
     Public WithEvents FRM_AvailableDA As System.Windows.Forms.GroupBox
-    Public WithEvents CMB_AvailableDA As AFTComboBox
+    Friend WithEvents CMB_AvailableDA As AFTComboBox
     Public WithEvents OPT_MinMaxDA_Minimum As System.Windows.Forms.RadioButton
     Public WithEvents OPT_MinMaxDA_Maximum As System.Windows.Forms.RadioButton
     Public WithEvents TXT_DAValue As System.Windows.Forms.TextBox
-    Public WithEvents CMB_DAUnits As AFTComboBox
+    Friend WithEvents CMB_DAUnits As AFTComboBox
     Public WithEvents BTN_AddDA As System.Windows.Forms.Button
-    Public WithEvents LST_DefinedDA As AFTListBox
+    Friend WithEvents LST_DefinedDA As AFTListBox
     Public WithEvents BTN_RemoveDA As System.Windows.Forms.Button
     Friend WithEvents LBL_Name As System.Windows.Forms.Label
-    Public WithEvents CMB_DAObjectType As AFTComboBox
+    Friend WithEvents CMB_DAObjectType As AFTComboBox
     Friend WithEvents LBL_ObjectType As System.Windows.Forms.Label
     Public WithEvents TXT_DAName As System.Windows.Forms.TextBox
     Public WithEvents BTN_EditDA As System.Windows.Forms.Button
@@ -842,7 +842,7 @@ Partial Class DesignAlertMgrFrm
     Public WithEvents OPT_DisplayPipes_Selected As System.Windows.Forms.RadioButton
     Public WithEvents OPT_DisplayPipes_All As System.Windows.Forms.RadioButton
     Public WithEvents BTN_SelectPipes_None As System.Windows.Forms.Button
-    Public WithEvents LST_ShowPipesJcts As AFTCheckedListBox
+    Friend WithEvents LST_ShowPipesJcts As AFTCheckedListBox
     Public WithEvents BTN_SelectPipes_All As System.Windows.Forms.Button
     Public WithEvents BTN_SelectSpecialPipes As System.Windows.Forms.Button
     Public WithEvents BTN_SelectPipes_Invert As System.Windows.Forms.Button

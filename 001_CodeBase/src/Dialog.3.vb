@@ -51,7 +51,7 @@ Partial Module Dialog
             Else
                 Msg = "Cannot save output to file in Demo Option 1."
             End If
-            Call ShowMessage(Msg, MsgBoxStyle.Exclamation Or MsgBoxStyle.OkOnly, 0)
+            Call ShowMessage(Msg, MessageBoxIcon.Exclamation, MessageBoxButtons.OK)
             Exit Sub
         End If
 

@@ -15,6 +15,10 @@ Friend Class EPANetFile
     Private ReadOnly Sections As New Dictionary(Of String, List(Of String()))
     Private ReadOnly NodeNumbers As New Dictionary(Of String, Integer)(StringComparer.OrdinalIgnoreCase)
     Private ReadOnly LinkNumbers As New Dictionary(Of String, Integer)(StringComparer.OrdinalIgnoreCase)
+    ''' <summary>
+    ''' Pumps and valves become nodes of the imported model; their numbers follow the nodes'.
+    ''' </summary>
+    Private ReadOnly PumpValveNumbers As New Dictionary(Of String, Integer)(StringComparer.OrdinalIgnoreCase)
 
     Friend Sub New(ByVal sFile As String)
         FileName = sFile
@@ -90,9 +94,9 @@ Friend Class EPANetFile
         NumberSections(LinkSections, LinkNumbers)
         For Each Section As String In New String() {"PUMPS", "VALVES"}
             For Each Fields As String() In Lines(Section)
-                If Not NodeNumbers.ContainsKey(Fields(0)) Then
+                If Not PumpValveNumbers.ContainsKey(Fields(0)) Then
                     NextNode += 1
-                    NodeNumbers.Add(Fields(0), NextNode)
+                    PumpValveNumbers.Add(Fields(0), NextNode)
                 End If
             Next
         Next
@@ -164,12 +168,12 @@ Friend Class EPANetFile
             For i As Integer = 3 To Fields.Length - 2
                 If Fields(i).ToUpper = "HEAD" Then CurveID = Fields(i + 1)
             Next
-            EPAInfo.AddPump(Node(Fields(0)), Node(Fields(1)), Node(Fields(2)), CurveID, Fields(0), Fields(1), Fields(2))
+            EPAInfo.AddPump(PumpValveNumbers(Fields(0)), Node(Fields(1)), Node(Fields(2)), CurveID, Fields(0), Fields(1), Fields(2))
         Next
         For Each Fields As String() In Lines("VALVES")
             Dim ValveType As TransferEPA_Form.EPA_ValveTypes = TransferEPA_Form.EPA_ValveTypes.FCV
             If Fields.Length > 4 Then [Enum].TryParse(Fields(4).ToUpper, ValveType)
-            EPAInfo.AddValve(Node(Fields(0)), Node(Fields(1)), Node(Fields(2)), Num(Fields, 3), Num(Fields, 5), ValveType, Fields(0), Fields(1), Fields(2))
+            EPAInfo.AddValve(PumpValveNumbers(Fields(0)), Node(Fields(1)), Node(Fields(2)), Num(Fields, 3), Num(Fields, 5), ValveType, Fields(0), Fields(1), Fields(2))
         Next
 
         ' Curve points; a ";PUMP:", ";VOLUME:" or ";EFFICIENCY:" comment line gives the kind of the
@@ -192,9 +196,18 @@ Friend Class EPANetFile
             If NodeNumbers.ContainsKey(Fields(0)) Then EPAInfo.AddCoord(Node(Fields(0)), Num(Fields, 1), Num(Fields, 2), Fields(0))
         Next
         For Each Fields As String() In Lines("VERTICES")
-            If LinkNumbers.ContainsKey(Fields(0)) Then EPAInfo.AddVertex(LinkNumbers(Fields(0)), Num(Fields, 1), Num(Fields, 2))
+            ' Pipe vertices go under the pipe's number, pump and valve vertices under theirs.
+            If LinkNumbers.ContainsKey(Fields(0)) AndAlso Lines("PIPES").Exists(Function(F) String.Compare(F(0), Fields(0), True) = 0) Then
+                EPAInfo.AddVertex(LinkNumbers(Fields(0)), Num(Fields, 1), Num(Fields, 2))
+            ElseIf PumpValveNumbers.ContainsKey(Fields(0)) Then
+                ' As in the EPANET import window, a numeric ID keeps its own number here.
+                EPAInfo.AddVertex(If(IsNumber(Fields(0)), CInt(Fields(0)), PumpValveNumbers(Fields(0))), Num(Fields, 1), Num(Fields, 2))
+            End If
         Next
 
+        ' EPANET's defaults when [OPTIONS] leaves them out.
+        EPAInfo.options.Units = "GPM"
+        EPAInfo.options.HeadLossModel = "H-W"
         For Each Fields As String() In Lines("OPTIONS")
             If Fields.Length >= 2 AndAlso Fields(0).ToUpper = "UNITS" Then EPAInfo.options.Units = Fields(1)
             If Fields.Length >= 2 AndAlso Fields(0).ToUpper = "HEADLOSS" Then EPAInfo.options.HeadLossModel = Fields(1)
@@ -220,7 +233,10 @@ Friend Class EPANetFile
         Using Builder As New TransferEPA_Form
             Dim Corrections As New Dictionary(Of String, Integer)
             For Each ID As String In NodeNumbers.Keys
-                If Not IsNumber(ID) Then Corrections.Add(ID, NodeNumbers(ID))
+                If Not IsNumber(ID) Then Corrections(ID) = NodeNumbers(ID)
+            Next
+            For Each ID As String In PumpValveNumbers.Keys
+                Corrections(ID) = PumpValveNumbers(ID)
             Next
             Builder.MakeAllJunctionList(EPAInfo, Corrections)
             Builder.CorrectNodeSpacing(EPAInfo)

@@ -439,6 +439,16 @@ Partial Friend Class ElbowForm
     ''' Copies sizing choices from the form into the elbow object. Constraints are rebuilt only when
     ''' automated sizing is used anywhere; otherwise the elbow keeps its existing constraints.
     ''' </summary>
+    ' Name written before the routine in the error log.
+    Private Const MODULE_NAME As String = "ElbowForm"
+
+    ''' <summary>
+    ''' Logs the error trapped in the routine named, with its description, to the debug log.
+    ''' </summary>
+    Private Sub WriteMessage(ByVal RoutineName As String)
+        WriteDebugLineToFile(Now.ToString("yyyy-MM-dd HH:mm:ss") & " " & RoutineName & ": " & Err.Description, 0)
+    End Sub
+
     Private Sub TransferOptimizationData()
         On Error GoTo ErrHandler
         Dim Constraint As AFTListItem

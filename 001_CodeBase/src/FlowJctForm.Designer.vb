@@ -1,5 +1,7 @@
 Partial Class FlowJctForm
     Inherits System.Windows.Forms.Form
+    ' Set by the first disposing call of Dispose.
+    Private ah As Boolean
 
     'NOTE: The following procedure is required by the Windows Form Designer
     'It can be modified using the Windows Form Designer.  

@@ -546,6 +546,11 @@ Module GRAPHICS
     ''' Copies every Group0 series, plus the first Group1 series when overlays exist, to the
     ''' clipboard as tab-separated text, one row per point index.
     ''' </summary>
+    ''' <summary>True when the graph holds overlay series (its second chart group, where DrawCurveOnGraph puts overlays).</summary>
+    Public Function GraphOverlayDataExists(ByVal LocalGraph As C1.Win.C1Chart.C1Chart) As Boolean
+        Return LocalGraph.ChartGroups.Group1.ChartData.SeriesList.Count > 0
+    End Function
+
     Public Sub CopyGraphData(ByRef LocalGraph As C1.Win.C1Chart.C1Chart, Optional ByRef ParentForm As System.Windows.Forms.Form = Nothing)
         Dim XVal() As Single
         Dim YVal() As Single
@@ -3162,11 +3167,11 @@ Module GRAPHICS
             ElseIf EditType = UserEditType.ReverseColors Then
                 ' The colours run the other way; each band keeps its operator and value.
                 Dim Bands As New List(Of Tuple(Of Operators, Single))(ColorMap.Values)
-                Dim NewMap As New Dictionary(Of AFTHSLColor, Tuple(Of Operators, Single))
+                Dim ReversedMap As New Dictionary(Of AFTHSLColor, Tuple(Of Operators, Single))
                 For i As Integer = 0 To Keys.Count - 1
-                    NewMap.Add(Keys(Keys.Count - 1 - i), Bands(i))
+                    ReversedMap.Add(Keys(Keys.Count - 1 - i), Bands(i))
                 Next
-                ColorMap = NewMap
+                ColorMap = ReversedMap
                 UserInputExists = True
                 Return
             End If

@@ -254,11 +254,11 @@ Partial Friend Class GSCForm
 		End If
 		CHK_TextDebug.Tag = DOTCtrlEnum.DOTCtrlOPTDEBUG
 		CMB_DebugSeparator.Tag = DOTCtrlEnum.DOTCtrlOPTDEBUG
-		CMB_GoalSeekingMethod.AFTListSetSelectedItem(NearLong(GSCData.DOTCtrlData(DOTCtrlEnum.DOTCtrlGoalSolveMethodParamIndex).ParamVal, True), True)
+		CMB_GoalSeekingMethod.AFTListSetSelectedItem(NearLong(GSCData.DOTCtrlData(DOTCtrlEnum.DOTCtrlGoalSeekMethod).ParamVal, True), True)
 		' Falls back to the first item when the stored method left nothing selected, such as a
 		' method not in the list.
 		If CMB_GoalSeekingMethod.SelectedIndex < 0 Then CMB_GoalSeekingMethod.SelectedIndex = 0
-		CMB_SearchMethod.AFTListSetSelectedItem(NearLong(GSCData.DOTCtrlData(DOTCtrlEnum.DOTCtrlSearchMethodParamIndex).ParamVal, True), True)
+		CMB_SearchMethod.AFTListSetSelectedItem(NearLong(GSCData.DOTCtrlData(DOTCtrlEnum.DOTCtrlSearchMethod).ParamVal, True), True)
 		If CMB_SearchMethod.SelectedIndex < 0 Then CMB_SearchMethod.SelectedIndex = 0
 		' The beta options apply only to goal seeking method 1; with any other method they are
 		' left untouched.
@@ -267,11 +267,11 @@ Partial Friend Class GSCForm
 			OPT_BetaUser.Checked = False
 			' A negative initial beta means automatic; any other value is shown as the user's
 			' entry.
-			If GSCData.DOTCtrlData(DOTCtrlEnum.DOTCtrlInitialBeta).ParamVal < 0 Then
+			If GSCData.DOTCtrlData(DOTCtrlEnum.DOTCtrlBetaInitial).ParamVal < 0 Then
 				OPT_BetaAuto.Checked = True
 			Else
 				OPT_BetaUser.Checked = True
-				TXT_BetaInitial.Text = GSCData.DOTCtrlData(DOTCtrlEnum.DOTCtrlInitialBeta).ParamVal
+				TXT_BetaInitial.Text = GSCData.DOTCtrlData(DOTCtrlEnum.DOTCtrlBetaInitial).ParamVal
 			End If
 		End If
 	End Sub
@@ -350,14 +350,14 @@ Partial Friend Class GSCForm
 		If IsCheckBoxChecked(CHK_UseWeightFactorsOnGoals) Then
 			GSCData.DOTCtrlData(DOTCtrlEnum.DOTCtrlGoalWeighting).ParamVal = GSCData.DOTCtrlData(DOTCtrlEnum.DOTCtrlGoalWeighting).ParamVal + 2
 		End If
-		GSCData.DOTCtrlData(DOTCtrlEnum.DOTCtrlGoalSolveMethodParamIndex).ParamVal = CMB_GoalSeekingMethod.AFTListSelectedValue
-		GSCData.DOTCtrlData(DOTCtrlEnum.DOTCtrlSearchMethodParamIndex).ParamVal = CMB_SearchMethod.AFTListSelectedValue
+		GSCData.DOTCtrlData(DOTCtrlEnum.DOTCtrlGoalSeekMethod).ParamVal = CMB_GoalSeekingMethod.AFTListSelectedValue
+		GSCData.DOTCtrlData(DOTCtrlEnum.DOTCtrlSearchMethod).ParamVal = CMB_SearchMethod.AFTListSelectedValue
 		' -1 marks automatic initial beta. A typed value is kept only when goal seeking method 1
 		' is chosen with the user option, so choosing any other method discards it.
-		GSCData.DOTCtrlData(DOTCtrlEnum.DOTCtrlInitialBeta).ParamVal = -1
+		GSCData.DOTCtrlData(DOTCtrlEnum.DOTCtrlBetaInitial).ParamVal = -1
 		If CMB_GoalSeekingMethod.AFTListSelectedValue = 1 Then
 			If OPT_BetaUser.Checked Then
-				GSCData.DOTCtrlData(DOTCtrlEnum.DOTCtrlInitialBeta).ParamVal = CDouble(TXT_BetaInitial.Text, False, False)
+				GSCData.DOTCtrlData(DOTCtrlEnum.DOTCtrlBetaInitial).ParamVal = CDouble(TXT_BetaInitial.Text, False, False)
 			End If
 		End If
 		If CHK_IPRINT.CheckState = CheckState.Checked Then

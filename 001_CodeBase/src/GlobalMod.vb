@@ -497,4 +497,10 @@ Partial Module GlobalMod
         optLCd = 0
     End Enum
 
+    ' Whether a tolerance or a preference is taken relative to the value or as an absolute amount.
+    Public Enum PrefRelAbsEnum
+        prefrelabsRelative = 0
+        prefrelabsAbsolute = 1
+    End Enum
+
 End Module

@@ -1,7 +1,6 @@
 Option Strict Off
 Option Explicit On
 
-Imports DevExpress.XtraCharts
 
 ''' <summary>
 ''' Shared state of the graph windows: the graph list folders, the status and guide windows used
@@ -48,6 +47,10 @@ Friend Module Graph
     Public Const GraphIconsUnloaded As Integer = 0
     Public Const GraphIconsloaded As Integer = 12
     Public Const GraphIconsChanged As Integer = 24
+
+    ''' <summary>Zero and one as Single, for the pump curve calls that take Single arguments.</summary>
+    Public Const ZERO_DOUBLE_SINGLE As Single = 0.0F
+    Public Const ONECONSTANT_SINGLE As Single = 1.0F
 
     Private mGraphIcons As ImageList
     Private mFormatIndex As Integer = 0
@@ -108,6 +111,20 @@ Friend Module Graph
     End Function
 
     ''' <summary>
+    ''' Speed ratio (1 = full speed) a pump ran at in the solution: the solved steady speed, or,
+    ''' before a solution, its specified speed. With ForceActualSpeed False a pump that is not
+    ''' controlling its speed counts as running at its specified speed.
+    ''' </summary>
+    Public Function GetPumpSpeed(ByVal JctIndex As Integer, Optional ByVal ForceActualSpeed As Boolean = True) As Single
+        If JctIndex <= 0 OrElse JctIndex > UBound(JctObj) OrElse JctObj(JctIndex) Is Nothing OrElse JctObj(JctIndex).JPump Is Nothing Then Return 1
+        With JctObj(JctIndex).JPump
+            If (ForceActualSpeed Or .IsPumpControlling) And .SteadySpeed > 0 Then Return .SteadySpeed
+            If .Speed > 0 Then Return .Speed
+        End With
+        Return 1
+    End Function
+
+    ''' <summary>
     ''' Makes the graph the active graph window (FORMGraph).
     ''' </summary>
     Public Sub SetGraphForm(ByVal gf As GraphForm)
@@ -138,9 +155,9 @@ Friend Module Graph
         Public Property Key As String
         Public Property LineColor As Color
         Public Property LineThick As Integer
-        Public Property LineDashStyle As DashStyle
+        Public Property LineDashStyle As DevExpress.XtraCharts.DashStyle
 
-        Public Sub New(ByVal Key As String, ByVal LineColor As Color, ByVal LineThick As Integer, ByVal LineDashStyle As DashStyle)
+        Public Sub New(ByVal Key As String, ByVal LineColor As Color, ByVal LineThick As Integer, ByVal LineDashStyle As DevExpress.XtraCharts.DashStyle)
             Me.Key = Key
             Me.LineColor = LineColor
             Me.LineThick = LineThick
@@ -225,11 +242,11 @@ Friend Module Graph
         ''' <summary>
         ''' Takes the newest point of the series as the next point of the pump curve.
         ''' </summary>
-        Public Sub ProcessPoints(ByVal JctIndex As Integer, ByVal s As Series, ByVal Speed As PumpSpeedEnum, ByVal Corrected As Boolean)
+        Public Sub ProcessPoints(ByVal JctIndex As Integer, ByVal s As DevExpress.XtraCharts.Series, ByVal Speed As PumpSpeedEnum, ByVal Corrected As Boolean)
             Dim cd As CurveData = Nothing
             If s Is Nothing OrElse s.Points.Count = 0 Then Exit Sub
             If Not Curves.TryGetValue(CurveKey(JctIndex, Speed, Corrected), cd) Then Exit Sub
-            Dim p As SeriesPoint = s.Points(s.Points.Count - 1)
+            Dim p As DevExpress.XtraCharts.SeriesPoint = s.Points(s.Points.Count - 1)
             cd.Flows.Add(CSng(p.NumericalArgument))
             cd.Heads.Add(CSng(p.Values(0)))
         End Sub
@@ -285,7 +302,7 @@ Friend Module Graph
         ''' pump's curves (speeds, corrected or not) are joined in flow order; a limit found on one
         ''' curve only is drawn as a vertical line from zero head up to the curve.
         ''' </summary>
-        Public Function FinalizeSeries(ByVal Pumps As List(Of GraphMultiPump)) As List(Of Series)
+        Public Function FinalizeSeries(ByVal Pumps As List(Of GraphMultiPump)) As List(Of DevExpress.XtraCharts.Series)
             Dim JctIndices As New List(Of Integer)
             If Pumps IsNot Nothing Then
                 For Each p As GraphMultiPump In Pumps
@@ -298,7 +315,7 @@ Friend Module Graph
         ''' <summary>
         ''' The same for the pumps of a pump versus system instruction, keyed by pump tag.
         ''' </summary>
-        Public Function FinalizeSeries(ByVal PumpCurveSetByTag As Dictionary(Of Integer, RENVEVIAGraphFunctions.RENVEVIAGraphInstruction_PumpvSystem.PumpSystemCurveSeriesSet)) As List(Of Series)
+        Public Function FinalizeSeries(ByVal PumpCurveSetByTag As Dictionary(Of Integer, RENVEVIAGraphFunctions.RENVEVIAGraphInstruction_PumpvSystem.PumpSystemCurveSeriesSet)) As List(Of DevExpress.XtraCharts.Series)
             Dim JctIndices As New List(Of Integer)
             If PumpCurveSetByTag IsNot Nothing Then
                 For Each tag As Integer In PumpCurveSetByTag.Keys
@@ -309,8 +326,8 @@ Friend Module Graph
             Return BuildSeries(JctIndices)
         End Function
 
-        Private Function BuildSeries(ByVal JctIndices As List(Of Integer)) As List(Of Series)
-            Dim result As New List(Of Series)
+        Private Function BuildSeries(ByVal JctIndices As List(Of Integer)) As List(Of DevExpress.XtraCharts.Series)
+            Dim result As New List(Of DevExpress.XtraCharts.Series)
             Dim limitNames As String() = {"AOR Lower", "AOR Upper", "POR Lower", "POR Upper"}
 
             For Each jct As Integer In JctIndices
@@ -325,20 +342,20 @@ Friend Module Graph
                     Next
                     If pts.Count = 0 Then Continue For
 
-                    Dim s As New Series(JctObj(jct).Number & ":" & limitName, ViewType.SwiftPlot)
+                    Dim s As New DevExpress.XtraCharts.Series(JctObj(jct).Number & ":" & limitName, DevExpress.XtraCharts.ViewType.SwiftPlot)
                     s.LegendText = JctObj(jct).Number & ":" & limitName
                     If pts.Count = 1 Then
-                        s.Points.Add(New SeriesPoint(pts.Keys(0), 0))
+                        s.Points.Add(New DevExpress.XtraCharts.SeriesPoint(pts.Keys(0), 0))
                     End If
                     For Each kv As KeyValuePair(Of Single, Single) In pts
-                        s.Points.Add(New SeriesPoint(kv.Key, kv.Value))
+                        s.Points.Add(New DevExpress.XtraCharts.SeriesPoint(kv.Key, kv.Value))
                     Next
 
                     ' The line takes the default style of its region kind.
                     Dim styleKey As String = limitName.Substring(0, 3)
                     For Each sk As SeriesByKey In DefaultSeriesByKey
-                        If sk.Key = styleKey AndAlso TypeOf s.View Is SwiftPlotSeriesView Then
-                            With CType(s.View, SwiftPlotSeriesView)
+                        If sk.Key = styleKey AndAlso TypeOf s.View Is DevExpress.XtraCharts.SwiftPlotSeriesView Then
+                            With CType(s.View, DevExpress.XtraCharts.SwiftPlotSeriesView)
                                 .Color = sk.LineColor
                                 .LineStyle.Thickness = sk.LineThick
                                 .LineStyle.DashStyle = sk.LineDashStyle

@@ -610,7 +610,7 @@ Partial Friend Class GraphDataForm
         ' The flag stops the item check handler firing for each item during the update. It is then
         ' run once by hand with empty arguments.
         suppressPvSMultiplePumpsCheck = True
-		UpdateAFTCheckedListBox(chklst_PvSMultiplePumps, NewList)
+		UpdateRENVEVIACheckedListBox(chklst_PvSMultiplePumps, NewList)
         suppressPvSMultiplePumpsCheck = False
         chklst_PvSMultiplePumps_ItemCheck(Nothing, Nothing)
 		

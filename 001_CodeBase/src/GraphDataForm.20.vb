@@ -581,12 +581,12 @@ Partial Friend Class GraphDataForm
                     ' And binds tighter than Or here, so the test reads (water hammer analysis
                     ' with transient data) or XTS analysis. The "Steady-State " prefix built
                     ' here is added only to steady-state titles that are not elevation.
-                    If FORMMDI.AnalysisType = analysisTypeEnum.analysisTypeTransientWH And TransientDataExists() Or
+                    If FORMMDI.AnalysisType = analysisTypeEnum.analysisTypeTransientWH And TransientDataExists Or
                         FORMMDI.AnalysisType = analysisTypeEnum.analysisTypeTransientXTS Then
                         stringSS = LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, "Steady-State", "", "", "", "") & " "
                     End If
                     'Puts the parameter type before the group headers if it is transient
-                    If FORMMDI.AnalysisType = analysisTypeEnum.analysisTypeTransientWH And TransientDataExists() Then
+                    If FORMMDI.AnalysisType = analysisTypeEnum.analysisTypeTransientWH And TransientDataExists Then
                         ' With water hammer transient data, the name comes from the pipe
                         ' output header for the chosen parameter on either axis. Otherwise it
                         ' is the selected combo item name of that axis.

@@ -71,26 +71,26 @@ Partial Friend Class GraphDataForm
 
             .BindStart()
             .AFTList.Clear()
-            .AFTListAdd("Pipes", objtypePipeTransient)
-            .AFTListAdd("Junctions (General)", objtypeJctTransient)
+            .AFTListAdd("Pipes", objtypesEnum.objtypePipeTransient)
+            .AFTListAdd("Junctions (General)", objtypesEnum.objtypeJctTransient)
             'only show pumps if there is at least one pump in the system
             If NumberOfComponentTypes(compPump) > 0 Then
-                .AFTListAdd("Pumps", objtypePumpTransient) '2007.05.22
+                .AFTListAdd("Pumps", objtypesEnum.objtypePumpTransient) '2007.05.22
             End If
             'valves include check valves; only add to box if they exist
             If NumberOfComponentTypes(compPRValve) + NumberOfComponentTypes(compPBValve) + NumberOfComponentTypes(compPSValve) + NumberOfComponentTypes(compFCValve) + NumberOfComponentTypes(compCheckValve) > 0 Then
-                .AFTListAdd("Valves", objtypeValveTransient)
+                .AFTListAdd("Valves", objtypesEnum.objtypeValveTransient)
             End If
             If NumberOfComponentTypes(compHX) > 0 Then
-                .AFTListAdd("Heat Exchangers", objtypeHexTransient)
+                .AFTListAdd("Heat Exchangers", objtypesEnum.objtypeHexTransient)
             End If
             'only show reservoirs if at least one exists
             If NumberOfComponentTypes(compTank) > 0 Then
-                .AFTListAdd("Reservoir", objtypeTankTransient)
+                .AFTListAdd("Reservoir", objtypesEnum.objtypeTankTransient)
             End If
             ' Pipes and general junctions are always listed, so the pipe entry always exists to be
             ' selected. Other kinds appear only when the model holds at least one of them.
-            .SelectedIndex = cmb_XTSTypes.AFTListGetIndex(objtypePipeTransient)
+            .SelectedIndex = cmb_XTSTypes.AFTListGetIndex(objtypesEnum.objtypePipeTransient)
 
             .BindEnd()
         End With
@@ -110,13 +110,13 @@ Partial Friend Class GraphDataForm
 
         '2007.05.22
         Select Case TransientObjType
-            Case objtypePipeTransient
+            Case objtypesEnum.objtypePipeTransient
                 LoadPipesIntoList(chklst_XTSObjects, False, True, False)
-            Case objtypeJctTransient
+            Case objtypesEnum.objtypeJctTransient
                 LoadJctsIntoList(chklst_XTSObjects, 0, False, 0, True, False, True, True)
-            Case objtypePumpTransient
+            Case objtypesEnum.objtypePumpTransient
                 LoadJctsIntoList(chklst_XTSObjects, compPump, False, 0, True, False, True, False)
-            Case objtypeValveTransient
+            Case objtypesEnum.objtypeValveTransient
                 ' All five valve kinds go into the same list. Only this first call passes True in
                 ' the seventh argument, as the single-kind cases do.
                 LoadJctsIntoList(chklst_XTSObjects, compPRValve, False, 0, True, False, True, False) 'pressure reducing valve
@@ -124,9 +124,9 @@ Partial Friend Class GraphDataForm
                 LoadJctsIntoList(chklst_XTSObjects, compPSValve, False, 0, True, False, False, False)
                 LoadJctsIntoList(chklst_XTSObjects, compFCValve, False, 0, True, False, False, False)
                 LoadJctsIntoList(chklst_XTSObjects, compCheckValve, False, 0, True, False, False, False)
-            Case objtypeHexTransient
+            Case objtypesEnum.objtypeHexTransient
                 LoadJctsIntoList(chklst_XTSObjects, compHX, False, 0, True, False, True, False)
-            Case objtypeTankTransient
+            Case objtypesEnum.objtypeTankTransient
                 LoadJctsIntoList(chklst_XTSObjects, compTank, False, 0, True, False, True, False)
 
             Case Else
@@ -144,17 +144,17 @@ Partial Friend Class GraphDataForm
 
             ' These labels differ from the combo box entries ("Junctions (General)", "Reservoir"),
             ' so they cannot be used to find an item there.
-            Case objtypePipeTransient
+            Case objtypesEnum.objtypePipeTransient
                 ObjText = "Pipes"
-            Case objtypeJctTransient
+            Case objtypesEnum.objtypeJctTransient
                 ObjText = "Junctions"
-            Case objtypePumpTransient
+            Case objtypesEnum.objtypePumpTransient
                 ObjText = "Pumps"
-            Case objtypeValveTransient
+            Case objtypesEnum.objtypeValveTransient
                 ObjText = "Valves"
-            Case objtypeHexTransient
+            Case objtypesEnum.objtypeHexTransient
                 ObjText = "Heat Exchangers"
-            Case objtypeTankTransient
+            Case objtypesEnum.objtypeTankTransient
                 ObjText = "Reservoirs"
             Case Else
                 WriteLog()

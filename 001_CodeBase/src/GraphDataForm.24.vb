@@ -698,7 +698,7 @@ Partial Friend Class GraphDataForm
                         Else
                             ' Select the appropriate end flow
                             'UPGRADE_WARNING: Couldn't resolve default property of object Me.lst_PvSSinglePumps.SelectedIndex. Click for more: 'ms-help://MS.VSCC.11.0/DFCti60186/Microsoft_VisualStudio_Languages_2010_VBAuthoring_Client/Studio/|App/MSHelpStore/common/|MS.VSCC.11.0/DFCti60186/Microsoft_VisualStudio_Languages_2010_VBAuthoring_Client/http/SOFTWARE/Microsoft/Microsoft SDKs/Windows/v7.0A/WinFX/3.0/htmlfiles/wpf_bg.htm|href
-                            MaxFlowRateAt100Percent = GlobalMod.PumpData(Me.lst_PvSSinglePumps.SelectedIndex + 1).FlowEndOfCurve
+                            MaxFlowRateAt100Percent = PumpData(Me.lst_PvSSinglePumps.SelectedIndex + 1).FlowEndOfCurve
 
                         End If
 
@@ -717,7 +717,7 @@ Partial Friend Class GraphDataForm
                                 ' the item is checked.
                                 j = j + 1
                                 If .GetItemChecked(i) Then
-                                    MaxFlowRateAt100Percent = MaxFlowRateAt100Percent + GlobalMod.PumpData(j).FlowEndOfCurve
+                                    MaxFlowRateAt100Percent = MaxFlowRateAt100Percent + PumpData(j).FlowEndOfCurve
                                 End If
                             Next i
                         End With
@@ -734,7 +734,7 @@ Partial Friend Class GraphDataForm
                             For i = 0 To .Items.Count - 1
                                 j = j + 1
                                 If .GetItemChecked(i) Then
-                                    MaxFlowRateAt100Percent = MaxFlowRateAt100Percent + GlobalMod.PumpData(j).FlowEndOfCurve
+                                    MaxFlowRateAt100Percent = MaxFlowRateAt100Percent + PumpData(j).FlowEndOfCurve
                                     Exit For
                                 End If
                             Next i

@@ -442,12 +442,12 @@ Partial Class GraphDataForm
                         .RowData(iRow) = iGroup
                         FORMGraph.GraphGrTransObj.AddProfileFlowPath()
                         For iPipe = 1 To NumP  '  added 2/1/08
-                            FORMGraph.GraphGrTransObj.ProfileFlowPath(FORMGraph.GraphGrTransObj.NumProfileFlowPaths).AddPipe(D(iPipe))
+                            FORMGraph.GraphGrTransObj.ProfileFlowPaths(FORMGraph.GraphGrTransObj.NumProfileFlowPaths).AddPipe(D(iPipe))
                         Next iPipe
 
                         'For all data graph defined to have start point marked as first pipe so put highest pipe number common junction here
-                        If FORMGraph.GraphGrTransObj.ProfileFlowPath(FORMGraph.GraphGrTransObj.NumProfileFlowPaths).PipeIndexFirst > 0 Then
-                            .TextMatrix(iRow, 2) = PipeObj(FORMGraph.GraphGrTransObj.ProfileFlowPath(FORMGraph.GraphGrTransObj.NumProfileFlowPaths).PipeIndexFirst).NumberAndName(False, 1, True)
+                        If FORMGraph.GraphGrTransObj.ProfileFlowPaths(FORMGraph.GraphGrTransObj.NumProfileFlowPaths).PipeIndexFirst > 0 Then
+                            .TextMatrix(iRow, 2) = PipeObj(FORMGraph.GraphGrTransObj.ProfileFlowPaths(FORMGraph.GraphGrTransObj.NumProfileFlowPaths).PipeIndexFirst).NumberAndName(False, 1, True)
                             .TextMatrix(iRow, 3) = .TextMatrix(iRow, 2)
                         Else
                             .TextMatrix(iRow, 2) = CStr(D(1))
@@ -456,15 +456,15 @@ Partial Class GraphDataForm
 
                         ' The common pipe starts as the first pipe in flow order, matching the
                         ' Start Pipe column.
-                        FORMGraph.GraphGrTransObj.ProfileFlowPath(FORMGraph.GraphGrTransObj.NumProfileFlowPaths).PipeTagCommon = D(1)
+                        FORMGraph.GraphGrTransObj.ProfileFlowPaths(FORMGraph.GraphGrTransObj.NumProfileFlowPaths).PipeTagCommon = D(1)
 
 
                         ' Adds NumP + 1 junctions, one more than pipes, as FindFlowPath returns
                         ' them.
                         For iPipe = 1 To NumP + 1
-                            FORMGraph.GraphGrTransObj.ProfileFlowPath(FORMGraph.GraphGrTransObj.NumProfileFlowPaths).AddJct(JD(iPipe))
+                            FORMGraph.GraphGrTransObj.ProfileFlowPaths(FORMGraph.GraphGrTransObj.NumProfileFlowPaths).AddJct(JD(iPipe))
                         Next iPipe
-                        FORMGraph.GraphGrTransObj.ProfileFlowPath(FORMGraph.GraphGrTransObj.NumProfileFlowPaths).GroupName = .TextMatrix(iRow, 1)
+                        FORMGraph.GraphGrTransObj.ProfileFlowPaths(FORMGraph.GraphGrTransObj.NumProfileFlowPaths).GroupName = .TextMatrix(iRow, 1)
 
                         ' Stores 1 in the start and common cells for multi-pipe paths and 0 for
                         ' single-pipe paths.

@@ -158,10 +158,12 @@ Partial Friend Class GraphDataForm
     Private BackUpTransientListSelectionStatus() As Boolean
 
     '/// PVS Curves (3/11/13)
+    ''' <summary>Set once Dispose has run, so a second Dispose call is told apart.</summary>
+    Private aj As Boolean
     Private mvarDirtySet As Boolean     'when true the data on DataGridView (Pump-Valve-System) needs to recalculated
     Private DirtyActive As Boolean      'used to avoid oscillatory dirty selections
     Private NumSelectedObjects As Integer       'the number of objects selected for recalculating data graph PVS system curve
-    Private SelectedObjects() As Boolean        'the objects selected fir recalculating data graph PVS system curve 
+    Private SelectedObjects() As Integer        'positions of the objects selected for recalculating data graph PVS system curve
     '/// 
 
     '/// Slurry Variables

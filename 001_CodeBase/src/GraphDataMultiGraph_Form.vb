@@ -264,10 +264,10 @@ Friend Class GraphDataMultiGraph_Form
         For Each Parm In Parms
             nd = TreeAddY1(Parm.Y1)
             ' Display units are rebuilt from the internal units rather than taken from Parms.
-            Parm.Y1UnitsDisplay = GetCustomDisplayUnit(Parm.Y1Units)
+            Parm.Y1UnitsDisplay = GetCustomDisplayUnit(GetUnitFamilyIndexFromUnitName(Parm.Y1Units), Parm.Y1Units)
             If Parm.Y2 > -1 Then
                 ndY2 = TreeAddY2(nd, Parm.Y2)
-                Parm.Y2UnitsDisplay = GetCustomDisplayUnit(Parm.Y2Units)
+                Parm.Y2UnitsDisplay = GetCustomDisplayUnit(GetUnitFamilyIndexFromUnitName(Parm.Y2Units), Parm.Y2Units)
                 TreeNodeSetData(ndY2, 2, Parm.Y2Show, Parm.Y2, Parm.Y2UnitsDisplay, Parm.Y2Maximum, Parm.Y2Minimum, Parm.Y2SteadyState, Parm.Y2DesignAlerts, Parm.Y2Units)
                 GetCorrectUnits(ndY2)
                 nd.ExpandAll()
@@ -1490,5 +1490,42 @@ Friend Class GraphDataMultiGraph_Form
         End Try
 
     End Sub
+#End Region
+
+#Region "Units"
+
+    ''' <summary>
+    ''' Index of the unit family holding a unit of this name (a user's own unit included); -1
+    ''' when no family holds it.
+    ''' </summary>
+    Private Shared Function GetUnitFamilyIndexFromCustomUnitName(ByVal UnitName As String) As Integer
+        If UnitName Is Nothing OrElse UNITS.UnitFamily Is Nothing Then Return -1
+        For f As Integer = 0 To UBound(UNITS.UnitFamily)
+            If UNITS.UnitFamily(f) Is Nothing Then Continue For
+            With UNITS.UnitFamily(f)
+                For u As Integer = 1 To .NumUnits
+                    If String.Compare(.UnitType(u).Name, UnitName.Trim, True) = 0 Then Return f
+                Next u
+            End With
+        Next f
+        Return -1
+    End Function
+
+    ''' <summary>
+    ''' The unit the program calculates in for a shown unit of family FamilyIndex: a user's own
+    ''' unit is calculated in its family's base unit, any other unit in itself.
+    ''' </summary>
+    Private Shared Function GetRENVEVIAInternalUnit(ByVal FamilyIndex As Integer, ByVal DisplayUnit As String) As String
+        With UNITS.UnitFamily(FamilyIndex)
+            For u As Integer = 1 To .NumUnits
+                If String.Compare(.UnitType(u).Name, DisplayUnit.Trim, True) = 0 Then
+                    If .UnitType(u).Source = 1 Or .UnitType(u).Status = 2 Then Return .BaseUnit
+                    Return .UnitType(u).Name
+                End If
+            Next u
+        End With
+        Return DisplayUnit
+    End Function
+
 #End Region
 End Class

@@ -1,4 +1,3 @@
-Imports DevExpress.XtraCharts
 
 Partial Friend Class GraphForm
     Inherits System.Windows.Forms.UserControl
@@ -32,6 +31,9 @@ Partial Friend Class GraphForm
     ''' </summary>
     Friend Sub GraphPropertiesChanged(ByVal GS As CGraphSet)
         If docTabMain IsNot Nothing AndAlso Me.Dock = DockStyle.Fill Then docTabMain.Caption = GraphName
+        ' A graph not yet placed in a graph tab has no tab, tiler or format window to update.
+        If docGraphTiler Is Nothing Or docTabMain Is Nothing Then Exit Sub
+        If FORMGraphFormatting Is Nothing Then Exit Sub
         CheckChanges()
         If FormGraphTabber IsNot Nothing Then FormGraphTabber.SetTabStyles()
     End Sub
@@ -68,7 +70,7 @@ Partial Friend Class GraphForm
     ''' the header without its second line.
     ''' </summary>
     Friend Function GraphTitleStripUnits(ByVal Area As GraphAreaEnum) As String
-        Dim ax As Axis2D = Nothing
+        Dim ax As DevExpress.XtraCharts.Axis2D = Nothing
         Select Case Area
             Case GraphAreaEnum.XAxis
                 ax = GraphAxisX
@@ -141,23 +143,31 @@ Partial Friend Class GraphForm
 
     ''' <summary>
     ''' Fills the data list: one node per series (Tag the series), one child per point (Tag the
-    ''' point), in series and point order.
+    ''' point), in series and point order, and repaints the chart. Returns "" when done, otherwise
+    ''' the error met.
     ''' </summary>
-    Friend Sub ShowData()
-        lstData.BeginUpdate()
-        lstData.Nodes.Clear()
-        For Each s As Series In GRA_Data.Series
-            Dim sNode As New TreeNode(If(s.LegendText <> "", s.LegendText, s.Name))
-            sNode.Tag = s
-            For Each p As SeriesPoint In s.Points
-                Dim pNode As New TreeNode(FormatNumber(p.NumericalArgument) & " : " & FormatNumber(p.Values(0)))
-                pNode.Tag = p
-                sNode.Nodes.Add(pNode)
+    Friend Function ShowData() As String
+        Try
+            lstData.BeginUpdate()
+            lstData.Nodes.Clear()
+            For Each s As DevExpress.XtraCharts.Series In GRA_Data.Series
+                Dim sNode As New TreeNode(If(s.LegendText <> "", s.LegendText, s.Name))
+                sNode.Tag = s
+                For Each p As DevExpress.XtraCharts.SeriesPoint In s.Points
+                    Dim pNode As New TreeNode(FormatNumber(p.NumericalArgument) & " : " & FormatNumber(p.Values(0)))
+                    pNode.Tag = p
+                    sNode.Nodes.Add(pNode)
+                Next
+                lstData.Nodes.Add(sNode)
             Next
-            lstData.Nodes.Add(sNode)
-        Next
-        lstData.EndUpdate()
-    End Sub
+            GRA_Data.Invalidate()
+            Return ""
+        Catch ex As Exception
+            Return ex.Message
+        Finally
+            lstData.EndUpdate()
+        End Try
+    End Function
 
     Private Shared Function FormatNumber(ByVal v As Double) As String
         Return Commonnumbers.FormattedNumber(v, v, v, OutputData.Digits)
@@ -179,9 +189,9 @@ Partial Friend Class GraphForm
 
     Private Sub MarkDataPoint(ByVal node As TreeNode)
         If node Is Nothing OrElse node.Level <> 1 Then Exit Sub
-        Dim s As Series = CType(node.Parent.Tag, Series)
+        Dim s As DevExpress.XtraCharts.Series = CType(node.Parent.Tag, DevExpress.XtraCharts.Series)
         MaxSelectedSeriesIndex = GRA_Data.Series.IndexOf(s)
-        CreateMaximumAnnotation(CType(node.Tag, SeriesPoint))
+        CreateMaximumAnnotation(CType(node.Tag, DevExpress.XtraCharts.SeriesPoint))
     End Sub
 
     Friend Sub lstData_AfterSelect(ByVal sender As Object, ByVal e As TreeViewEventArgs) Handles lstData.AfterSelect
@@ -221,9 +231,9 @@ Partial Friend Class GraphForm
     ''' style key (System, Composite, AOR, POR) takes that style, others the palette colour of
     ''' their index and a one-pixel solid line.
     ''' </summary>
-    Friend Sub FormatSeriesLine(ByVal Index As Integer, ByVal s As Series)
-        If s Is Nothing OrElse Not TypeOf s.View Is SwiftPlotSeriesView Then Exit Sub
-        Dim v As SwiftPlotSeriesView = CType(s.View, SwiftPlotSeriesView)
+    Friend Sub FormatSeriesLine(ByVal Index As Integer, ByVal s As DevExpress.XtraCharts.Series)
+        If s Is Nothing OrElse Not TypeOf s.View Is DevExpress.XtraCharts.SwiftPlotSeriesView Then Exit Sub
+        Dim v As DevExpress.XtraCharts.SwiftPlotSeriesView = CType(s.View, DevExpress.XtraCharts.SwiftPlotSeriesView)
         For Each sk As Graph.SeriesByKey In DefaultSeriesByKey
             If s.LegendText IsNot Nothing AndAlso s.LegendText.ToUpper.Contains(sk.Key.ToUpper) Then
                 v.Color = sk.LineColor
@@ -232,10 +242,10 @@ Partial Friend Class GraphForm
                 Exit Sub
             End If
         Next
-        Dim entries As PaletteEntry() = GRA_Data.GetPaletteEntries(Math.Max(Index + 1, 1))
+        Dim entries As DevExpress.XtraCharts.PaletteEntry() = GRA_Data.GetPaletteEntries(Math.Max(Index + 1, 1))
         If Index >= 0 And Index < entries.Length Then v.Color = entries(Index).Color
         v.LineStyle.Thickness = 1
-        v.LineStyle.DashStyle = DashStyle.Solid
+        v.LineStyle.DashStyle = DevExpress.XtraCharts.DashStyle.Solid
     End Sub
 
 #End Region
@@ -431,12 +441,12 @@ Partial Friend Class GraphForm
         _ShowTimeValue = TimeSeconds
         Dim x As Double = TimeSeconds
         If AnimtaionTimeUnits IsNot Nothing AndAlso AnimtaionTimeUnits <> "" Then x = TimeSeconds / UNITS.Convert_To_seconds(AnimtaionTimeUnits)
-        Dim line As ConstantLine = Nothing
-        For Each cl As ConstantLine In GraphAxisX.ConstantLines
+        Dim line As DevExpress.XtraCharts.ConstantLine = Nothing
+        For Each cl As DevExpress.XtraCharts.ConstantLine In GraphAxisX.ConstantLines
             If cl.Name = "TimeLabel" Then line = cl
         Next
         If line Is Nothing Then
-            line = New ConstantLine("TimeLabel", x)
+            line = New DevExpress.XtraCharts.ConstantLine("TimeLabel", x)
             line.Color = Color.Red
             line.ShowInLegend = False
             GraphAxisX.ConstantLines.Add(line)
@@ -455,7 +465,7 @@ Partial Friend Class GraphForm
     ''' </summary>
     Private Sub LoadSpecialFormats()
         SpecialFormats.Clear()
-        Dim entries As PaletteEntry() = GRA_Data.GetPaletteEntries(16)
+        Dim entries As DevExpress.XtraCharts.PaletteEntry() = GRA_Data.GetPaletteEntries(16)
         For i As Integer = 0 To entries.Length - 1
             SpecialFormats.Add(i, entries(i).Color)
         Next
@@ -470,16 +480,16 @@ Partial Friend Class GraphForm
     ''' bounds (the same legend text without the prefix), drawn dashed.
     ''' </summary>
     Private Sub resetMinMaxColors()
-        For Each s As Series In GRA_Data.Series
+        For Each s As DevExpress.XtraCharts.Series In GRA_Data.Series
             If s.Name = "Junctions" OrElse s.LegendText Is Nothing Then Continue For
             Dim t As String = s.LegendText
             If Not (t.StartsWith("Max ", StringComparison.OrdinalIgnoreCase) Or t.StartsWith("Min ", StringComparison.OrdinalIgnoreCase)) Then Continue For
             Dim baseText As String = t.Substring(4)
-            For Each b As Series In GRA_Data.Series
+            For Each b As DevExpress.XtraCharts.Series In GRA_Data.Series
                 If b Is s OrElse b.LegendText Is Nothing Then Continue For
                 If String.Compare(b.LegendText, baseText, True) = 0 Then
                     s.View.Color = b.View.Color
-                    If TypeOf s.View Is SwiftPlotSeriesView Then CType(s.View, SwiftPlotSeriesView).LineStyle.DashStyle = DashStyle.Dash
+                    If TypeOf s.View Is DevExpress.XtraCharts.SwiftPlotSeriesView Then CType(s.View, DevExpress.XtraCharts.SwiftPlotSeriesView).LineStyle.DashStyle = DevExpress.XtraCharts.DashStyle.Dash
                     Exit For
                 End If
             Next
@@ -496,7 +506,7 @@ Partial Friend Class GraphForm
     ''' removes it again.
     ''' </summary>
     Private Sub tb_Gr_Label_Click(ByVal sender As Object, ByVal e As C1.Win.C1Command.ClickEventArgs)
-        Dim a As TextAnnotation = GRA_Data.Annotations.AddTextAnnotation("A" & GRA_Data.Annotations.Count, "Label")
+        Dim a As DevExpress.XtraCharts.TextAnnotation = GRA_Data.Annotations.AddTextAnnotation("A" & GRA_Data.Annotations.Count, "Label")
         a.ShapeKind = Graph.LastAnnotation.ShapeKind
         a.ConnectorStyle = Graph.LastAnnotation.ConnectorStyle
         a.BackColor = Graph.LastAnnotation.BackColor
@@ -507,7 +517,7 @@ Partial Friend Class GraphForm
         a.RuntimeResizing = True
         a.RuntimeAnchoring = True
         Try
-            Dim pa As New PaneAnchorPoint
+            Dim pa As New DevExpress.XtraCharts.PaneAnchorPoint
             pa.AxisXCoordinate.Axis = GraphAxisX
             pa.AxisXCoordinate.AxisValue = (CDbl(GraphAxisX.VisualRange.MinValue) + CDbl(GraphAxisX.VisualRange.MaxValue)) / 2
             pa.AxisYCoordinate.Axis = GraphAxisY
@@ -521,6 +531,122 @@ Partial Friend Class GraphForm
         editor.IsNew = True
         editor.ShowDialog(Me)
         CheckChanges()
+    End Sub
+
+#End Region
+
+#Region "Window and chart events"
+
+    ''' <summary>
+    ''' Builds the toolbar and the time label settings of a new graph window.
+    ''' </summary>
+    Private Sub GraphForm_Load(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
+        If DesignMode Then Exit Sub
+        If GraphGrTransObj IsNot Nothing Then GraphGrTransObj.FRMGraph = Me
+        tsb_Graph_Results.ShowToolTips = True
+        TimeSettingsApply()
+    End Sub
+
+    ''' <summary>
+    ''' Starts a drag of the legend, header or an axis title, or (on a PFA graph) a selection box
+    ''' on the diagram; any click makes this the active graph.
+    ''' </summary>
+    Private Sub GRA_Data_MouseDown(ByVal sender As Object, ByVal e As MouseEventArgs) Handles GRA_Data.MouseDown
+        If (AnimationMode = AnimationModeEnum.AnimationModePlay) Then Exit Sub
+        If docGraphTiler IsNot Nothing AndAlso docGraphTiler.ControllerGraphAnimationMode = AnimationModeEnum.AnimationModePlay Then Exit Sub
+
+        startpoint = New PointF(e.X, e.Y)
+        MouseDownLoc = e.Location
+        If FORMGraph IsNot Me Then Graph.SetGraphForm(Me)
+
+        If e.Button <> MouseButtons.Left Then Exit Sub
+        Dim hit As DevExpress.XtraCharts.ChartHitInfo = GRA_Data.CalcHitInfo(e.Location)
+        Select Case hit.HitTest
+            Case DevExpress.XtraCharts.ChartHitTest.Legend
+                StartLegendDrag = True
+            Case DevExpress.XtraCharts.ChartHitTest.ChartTitle
+                StartTitleDrag = True
+            Case DevExpress.XtraCharts.ChartHitTest.AxisTitle
+                If hit.Axis Is GraphAxisX Then
+                    StartAxisXDrag = True
+                ElseIf hit.Axis Is GraphAxisY Then
+                    StartAxisYDrag = True
+                ElseIf GraphAxisY2 IsNot Nothing AndAlso hit.Axis Is GraphAxisY2 Then
+                    StartAxisY2Drag = True
+                End If
+            Case DevExpress.XtraCharts.ChartHitTest.Diagram, DevExpress.XtraCharts.ChartHitTest.Series
+                ' Only PFA graphs take points by a selection box.
+                If GraphGraphset.GraphType = GraphDataForm.formusageEnum.formusagePFA Then
+                    firstSelectionCorner = e.Location
+                    lastSelectionCorner = Point.Empty
+                    selectionRectangle = RectangleF.Empty
+                End If
+        End Select
+    End Sub
+
+    ''' <summary>
+    ''' Draws the selection box of a PFA graph over the chart while it is dragged.
+    ''' </summary>
+    Private Sub GRA_Data_Paint(ByVal sender As Object, ByVal e As PaintEventArgs) Handles GRA_Data.Paint
+        If selectionRectangle.IsEmpty Then Exit Sub
+        Using b As New SolidBrush(selectionRectColor)
+            e.Graphics.FillRectangle(b, selectionRectangle)
+        End Using
+        Using p As New Pen(selectionRectBorderColor)
+            e.Graphics.DrawRectangle(p, selectionRectangle.X, selectionRectangle.Y, selectionRectangle.Width, selectionRectangle.Height)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' The splitter beside the data list is drawn as a raised bar.
+    ''' </summary>
+    Private Sub Splitter2_Paint(ByVal sender As Object, ByVal e As PaintEventArgs) Handles Splitter2.Paint
+        ControlPaint.DrawBorder3D(e.Graphics, Splitter2.ClientRectangle, Border3DStyle.Raised)
+    End Sub
+
+    ''' <summary>
+    ''' Shows the toolbar's tool tips again whenever the pointer rests on it (a graph being
+    ''' animated turns them off).
+    ''' </summary>
+    Private Sub tsb_Graph_Results_MouseHover(ByVal sender As Object, ByVal e As EventArgs) Handles tsb_Graph_Results.MouseHover
+        tsb_Graph_Results.ShowToolTips = (AnimationMode <> AnimationModeEnum.AnimationModePlay)
+    End Sub
+
+#End Region
+
+#Region "Not-shown series label"
+
+    ''' <summary>
+    ''' Removes the label listing the series that have no solution (the labels placed on the
+    ''' chart by the graph functions), before the graph is drawn again.
+    ''' </summary>
+    Friend Sub RemoveSeriesNotShownLabel()
+        For Each c As Control In GRA_Data.Controls.Cast(Of Control)().ToList()
+            If TypeOf c Is Label Then
+                GRA_Data.Controls.Remove(c)
+                c.Dispose()
+            End If
+        Next
+    End Sub
+
+    ''' <summary>The not-shown label can be dragged about the chart with the left button.</summary>
+    Friend Sub LabelMouseDown(ByVal sender As Object, ByVal e As MouseEventArgs)
+        If e.Button = MouseButtons.Left Then
+            drag = True
+            mousex = e.X
+            mousey = e.Y
+        End If
+    End Sub
+
+    Friend Sub LabelMouseMove(ByVal sender As Object, ByVal e As MouseEventArgs)
+        If Not drag Then Exit Sub
+        Dim c As Control = CType(sender, Control)
+        c.Left = c.Left + e.X - mousex
+        c.Top = c.Top + e.Y - mousey
+    End Sub
+
+    Friend Sub LabelMouseUp(ByVal sender As Object, ByVal e As MouseEventArgs)
+        drag = False
     End Sub
 
 #End Region

@@ -27,6 +27,28 @@ Partial Friend Class GraphFormattingForm
         FORMGraphChild.FormatStackedGraphs()
     End Sub
 
+    ''' <summary>
+    ''' Puts the graph back to the program's own default format: the user's default format is
+    ''' set aside for this graph and the graph is reset.
+    ''' </summary>
+    Private Sub BTN_AppDefaults_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BTN_AppDefaults.Click
+        loading = True
+        If FORMGraphChild.GraphExists Then
+            Dim UserFormat As String = CurrentGraphFormat
+            CurrentGraphFormat = ""
+            FORMGraphChild.GraphReset(GraphForm.GraphAreaEnum.Graph)
+            CurrentGraphFormat = UserFormat
+            reInit()
+        End If
+        loading = False
+        FORMGraphChild.FormatStackedGraphs()
+    End Sub
+
+    ''' <summary>Opens the help file's index at the graph entries.</summary>
+    Private Sub BTN_Help_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BTN_Help.Click
+        Help.ShowHelp(Me, FORMMDI.Application_Help.HelpNamespace, HelpNavigator.KeywordIndex, "Graph")
+    End Sub
+
     Private Sub BTN_SetAsDefault_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BTN_SetAsDefault.Click
 
         'Note this graph is already formatted --> Default

@@ -1,7 +1,6 @@
 Option Strict Off
 Option Explicit On
 
-Imports DevExpress.XtraBars.Docking
 
 ''' <summary>
 ''' The main graph area of a graph tab (GraphTilerUC): one dock panel filling the control that
@@ -14,18 +13,18 @@ Friend Class GraphTilerGraphUC
 
     Friend Event GraphActive(ByVal gf As GraphForm)
 
-    Friend WithEvents DockManager1 As DockManager
-    Friend WithEvents DockPanel1 As DockPanel
+    Friend WithEvents DockManager1 As DevExpress.XtraBars.Docking.DockManager
+    Friend WithEvents DockPanel1 As DevExpress.XtraBars.Docking.DockPanel
     Friend BarAndDockingController1 As DevExpress.XtraBars.BarAndDockingController
 
     Private mGraph As GraphForm
 
     Public Sub New()
         BarAndDockingController1 = New DevExpress.XtraBars.BarAndDockingController
-        DockManager1 = New DockManager
+        DockManager1 = New DevExpress.XtraBars.Docking.DockManager
         DockManager1.Form = Me
         DockManager1.Controller = BarAndDockingController1
-        DockPanel1 = DockManager1.AddPanel(DockingStyle.Fill)
+        DockPanel1 = DockManager1.AddPanel(DevExpress.XtraBars.Docking.DockingStyle.Fill)
         DockPanel1.Text = ""
         DockPanel1.Options.ShowAutoHideButton = False
         DockPanel1.Options.ShowCloseButton = False
@@ -64,7 +63,7 @@ Friend Class GraphTilerGraphUC
     ''' apart.
     ''' </summary>
     Friend Sub SetGraphLocation(ByVal MainOnly As Boolean)
-        DockPanel1.Dock = DockingStyle.Fill
+        DockPanel1.Dock = DevExpress.XtraBars.Docking.DockingStyle.Fill
         If MainOnly Or mGraph Is Nothing Then
             DockPanel1.Text = ""
         Else

@@ -91,6 +91,11 @@ Friend Class GuideFormGraph
         Me.Location = New Point(x, y)
     End Sub
 
+    ''' <summary>Hides the direction bubbles, leaving the guide window open.</summary>
+    Friend Sub HideTooltips()
+        HideBubbles()
+    End Sub
+
     Private Sub HideBubbles()
         For Each b As GuideDirectionBubble In Bubbles.Values
             If Not b.IsDisposed AndAlso b.Visible Then b.Hide()

@@ -367,7 +367,7 @@ Public Class GuideItem
                 End If
             End If
         Next
-        For Each l In LabelList
+        For Each l As DBShow In LabelList
             Try
                 ' Count picks the bubble slot as well as the number shown. A failure for one
                 ' bubble is swallowed so the remaining bubbles still show.

@@ -9,7 +9,7 @@ Module HelpSource
         Bogus_Help_Topic = -1
         ' The help file's contents page, for messages that have no topic of their own.
         CurrentHelpID = -2
-        Adding_Custom_Pipe_Materials_to_the_Material_Database
+        Adding_Custom_Pipe_Materials_to_the_Material_Database = 0
         Annotations
         AppDesignReqs
         AutomaticallySelectedPipeSize

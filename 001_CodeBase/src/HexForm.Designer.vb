@@ -1,5 +1,7 @@
 Partial Class HexForm
     Inherits System.Windows.Forms.Form
+    ' Set by the first disposing call of Dispose.
+    Private bgAllowFormTermination As Boolean
 
     <System.Diagnostics.DebuggerNonUserCode()> _
     Public Sub New()

@@ -178,7 +178,7 @@ RetryLoop:
         Line = ""
         ' The header text comes from the fluid model database, so the section name follows that
         ' database.
-        SectionHeader = COMPDATA.DatabaseObj(eModelDefinitionsType.FluidModels).GetDBSectionHeader(eCESection.Preferences)
+        SectionHeader = COMPDATA.DatabaseObj(1).GetDBSectionHeader(CDatabaseObject.dbFieldTypes.dbFieldModelDataPref, False)
         Do Until ToUpperAFT(Line) = SectionHeader Or EOF(InFileNum)
             Line = LineInput(InFileNum)
             Line = Trim(Line)
@@ -253,7 +253,7 @@ RetryLoop:
         FileOpen(InFileNum, INI_FileName, OpenMode.Input, , OpenShare.Shared)
 
         Line = ""
-        SectionHeader = COMPDATA.DatabaseObj(eModelDefinitionsType.OutputModels).GetDBSectionHeader(eCESection.Preferences)
+        SectionHeader = COMPDATA.DatabaseObj(1).GetDBSectionHeader(CDatabaseObject.dbFieldTypes.dbFieldOutputControl, False)
         Do Until ToUpperAFT(Line) = SectionHeader Or EOF(InFileNum)
             Line = LineInput(InFileNum)
             Line = Trim(Line)
@@ -365,7 +365,7 @@ RetryLoop:
         FileOpen(InFileNum, INI_FileName, OpenMode.Input, , OpenShare.Shared)
 
         Line = ""
-        SectionHeader = COMPDATA.DatabaseObj(eModelDefinitionsType.ParameterModels).GetDBSectionHeader(eCESection.Preferences)
+        SectionHeader = COMPDATA.DatabaseObj(1).GetDBSectionHeader(CDatabaseObject.dbFieldTypes.dbFieldParameterPref, False)
         Do Until ToUpperAFT(Line) = SectionHeader Or EOF(InFileNum)
             Line = LineInput(InFileNum)
             Line = Trim(Line)
@@ -417,4 +417,16 @@ RetryLoop:
 
 
 #End Region
+    ' Where BuildFilePath looks for a file: the user's own copy (the user's data folder) or the one
+    ' beside the program.
+    Public Enum eFileScopeType
+        UserProject = PathsEnum.UserAppDataRoot
+        ProjectDirectory = PathsEnum.AppDirPath
+    End Enum
+
+    ' How the folders are searched: from the top folder down (BuildFilePath's plain folders).
+    Public Enum eSearchScope
+        SearchTopDown = 0
+    End Enum
+
 End Module

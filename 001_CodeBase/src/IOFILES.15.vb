@@ -528,4 +528,33 @@ ErrHandler:
 
     End Function
 
+    ' The database objects the RCM writes take their section headings from (a heading does not
+    ' depend on the database it is asked of).
+    Public Const DB_FPLLib As Integer = 1
+    Public Const DB_US_Unit As Integer = 1
+    Public Const DB_US_Visual As Integer = 1
+    Public Const DB_WorkspacePref As Integer = 1
+
+    ' The folder BuildFilePath puts the program's work files in: the user's data folder.
+    Public Enum FilePathTypeEnum
+        FilePath = PathsEnum.UserAppDataRoot
+    End Enum
+
+    ' The local iteration preferences (mode and automatic detection), as read from the INI file or
+    ' set to their defaults (LocalIterationDefaults True).
+    Private mvarLocalIterationMode As Integer = 2
+    Private mvarLocalIterationAutoDetect As Integer = -1
+    Private mvarLocalIterationDefaults As Boolean = True
+
+    Public Sub SetLocalIterationVars(ByVal Mode As Integer, ByVal AutoDetect As Integer, Optional ByVal AreDefaults As Boolean = False)
+        mvarLocalIterationMode = Mode
+        mvarLocalIterationAutoDetect = AutoDetect
+        mvarLocalIterationDefaults = AreDefaults
+    End Sub
+
+    Public Sub GetLocalIterationVars(ByRef Mode As Integer, ByRef AutoDetect As Integer)
+        Mode = mvarLocalIterationMode
+        AutoDetect = mvarLocalIterationAutoDetect
+    End Sub
+
 End Module

@@ -386,4 +386,14 @@ Partial Module IOFILES
 
     End Function
 
+    ' The fields of a pipe material database's connection line: the section it gives (pipe
+    ' materials) and the kind of database (an external file whose materials are appended).
+    Public Enum dbclassEnum
+        dbclassMaterial = CDatabaseObject.dbFieldTypes.dbFieldMaterial
+    End Enum
+
+    Public Enum dbsectypeEnum
+        dbsectypeAppendMats = CDatabaseObject.dbsourcetypeEnum.dbsourcetypeExternal
+    End Enum
+
 End Module

@@ -11,6 +11,13 @@ Friend Class ImportMaterialForm
 	'------------------------------------------------------------
 
 	Public Cancelled As Boolean
+	
+	' Pipe geometry codes (the values of CMB_Geometry, named by PIPEMOD.GeometryText).
+	Private Const CYLINDER As Integer = 0
+	Private Const CONCENTRIC_PIPE As Integer = 1
+	Private Const NON_CYLINDRICAL_DUCT As Integer = 2
+	Private Const COIL As Integer = 3
+	Private Const RECTANGULAR_DUCT As Integer = 4
 
 	Private Sub BTN_Close_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Close.Click
 

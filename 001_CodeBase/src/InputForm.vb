@@ -318,7 +318,7 @@ Partial Friend Class InputForm
         SetGeneralToTab(2)
     End Sub
 
-    Private Sub JunctionInputGrid_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Friend Sub JunctionInputGrid_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
         'This sub is invoked when the user double clicks a cell on the MD Junction Grid.
 
         Dim cii As Integer

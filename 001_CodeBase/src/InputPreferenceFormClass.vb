@@ -407,7 +407,7 @@ Partial Friend Class InputPreferenceForm
         Dim FoundItem As Integer, index As Integer, j As Integer
 
         With NewForm
-            .AllowOnlyObjType = ObjType.JunctionObj
+            .AllowOnlyObjType = COMPDATA.objtypesEnum.objtypeJct
             For j = 0 To (.LST_ShowJcts.AFTList.Count - 1)
                 index = .LST_ShowJcts.AFTList(j).Value
                 FoundItem = LST_ShowJcts.AFTListGetIndex(index)
@@ -446,7 +446,7 @@ Partial Friend Class InputPreferenceForm
         Dim FoundItem As Integer, index As Integer, j As Integer
 
         With NewForm
-            .AllowOnlyObjType = ObjType.PipeObj
+            .AllowOnlyObjType = COMPDATA.objtypesEnum.objtypePipe
             For j = 0 To (.LST_ShowPipes.AFTList.Count - 1)
                 index = .LST_ShowPipes.AFTList(j).Value
                 FoundItem = .LST_ShowPipes.AFTListGetIndex(index)

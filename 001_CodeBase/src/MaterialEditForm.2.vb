@@ -40,7 +40,7 @@ Partial Friend Class MaterialEditForm
             Exit Sub
         End If
 
-        If GetFrictionSourceType() <> SourceFileType.AFM Then
+        If GetFrictionSourceType() <> CDatabaseObject.dbsourcetypeEnum.dbsourcetypeLocalUser Then
             ErrMsg = "This friction data set cannot be changed because it is from a read-only file."
             MsgBox(ErrMsg, MsgBoxStyle.Information, AFTAppName)
             Exit Sub

@@ -82,7 +82,7 @@ Partial Friend Class MaterialEditForm
 
                     Else 'Add several lines if this property is curve fit.
 
-                        If PipeMaterialList(MatIndex).CurveFitType(n) = CurveFitTypeFlags.POLYFIT Then
+                        If PipeMaterialList(MatIndex).CurveFitType(n) = MatLibArrow6.InsulationCurveTypes.PolynomialFit Then
 
                             ' Shows "None" when there are no constants, or when the property has a
                             ' unit family whose units are not found. A negative family skips the
@@ -103,7 +103,7 @@ Partial Friend Class MaterialEditForm
                             End If
 
                         ElseIf PipeMaterialList(MatIndex).CurveFitType(n) = _
-                                CurveFitTypeFlags.LOOKUP Then
+                                MatLibArrow6.InsulationCurveTypes.RawDataEntry Then
 
                             If ((UnitsExist(PipeMaterialList(MatIndex).PropertyUnits(n)) = False) And _
                                 (PipeMaterialList(MatIndex).PhysicalPropertyUnitFamily(n) >= 0)) Then

@@ -970,4 +970,38 @@ Partial Module OUTPUT
         warninglevelWarning = 3
         warninglevelCritical = 4
     End Enum
+    ''' <summary>
+    ''' Writes the output window as text to FileName: for each page of its general, pipe and
+    ''' junction tabs, the page title, then the lines of its lists and the rows of its grids, cells
+    ''' split by Separator and each cell put between TextQualifier (e.g. a double quote, or
+    ''' nothing). ShowDoneMessage tells the user where the file went.
+    ''' </summary>
+    Public Sub ExportOutput(ByVal FileName As String, ByVal Separator As String, ByVal TextQualifier As String, ByVal ShowDoneMessage As Boolean)
+        Dim sb As New System.Text.StringBuilder
+        For Each Tab As C1.Win.C1Command.C1DockingTab In New C1.Win.C1Command.C1DockingTab() {FORMOutput.TAB_GeneralOutput, FORMOutput.TAB_PipeOutput, FORMOutput.TAB_JunctionOutput}
+            For Each Page As C1.Win.C1Command.C1DockingTabPage In Tab.TabPages
+                sb.AppendLine(TextQualifier & Page.Text & TextQualifier)
+                For Each Ctrl As System.Windows.Forms.Control In Page.Controls
+                    If TypeOf Ctrl Is System.Windows.Forms.ListBox Then
+                        For Each Item As Object In CType(Ctrl, System.Windows.Forms.ListBox).Items
+                            sb.AppendLine(TextQualifier & Replace(Item.ToString, vbTab, TextQualifier & Separator & TextQualifier) & TextQualifier)
+                        Next
+                    ElseIf TypeOf Ctrl Is C1.Win.C1FlexGrid.Classic.C1FlexGridClassic Then
+                        With CType(Ctrl, C1.Win.C1FlexGrid.Classic.C1FlexGridClassic)
+                            For Row As Integer = 0 To .Rows - 1
+                                Dim Cells As New List(Of String)
+                                For Col As Integer = 0 To .Cols - 1
+                                    Cells.Add(TextQualifier & Replace(.TextMatrix(Row, Col), vbCrLf, " ") & TextQualifier)
+                                Next Col
+                                sb.AppendLine(String.Join(Separator, Cells.ToArray()))
+                            Next Row
+                        End With
+                    End If
+                Next
+                sb.AppendLine()
+            Next
+        Next
+        System.IO.File.WriteAllText(FileName, sb.ToString)
+        If ShowDoneMessage Then MsgBox("The output was saved to " & FileName & ".", MsgBoxStyle.Information, AFTAppName)
+    End Sub
 End Module

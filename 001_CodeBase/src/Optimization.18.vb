@@ -173,11 +173,11 @@ Partial Module Optimization
     Public Function IsGATypeMethod() As Boolean
 
         Select Case OptimizationData.Method
-            Case OptCtrl.OptimizationMethodProvided.optGeneticSearch, _
-                 OptCtrl.OptimizationMethodProvided.optGeneticContinuousModernPenal, _
-                 OptCtrl.OptimizationMethodProvided.optGeneticContinuousSLPSearch, _
-                 OptCtrl.OptimizationMethodProvided.optGeneticDiscreteSLPSearch, _
-                 OptCtrl.OptimizationMethodProvided.optGeneticDiscreteModernPenal
+            Case optMethodEnum.optMethodGA, _
+                 optMethodEnum.optMethodGAWithContinuousMPM, _
+                 optMethodEnum.optMethodGAWithContinuousSLP, _
+                 optMethodEnum.optMethodGAWithContinuousSQP, _
+                 optMethodEnum.optMethodGAWithContinuousMMFD
                 IsGATypeMethod = True
             Case Else
                 IsGATypeMethod = False
@@ -192,10 +192,10 @@ Partial Module Optimization
     Public Function IsGAContinuousTypeMethod() As Boolean
 
         Select Case OptimizationData.Method
-            Case OptCtrl.OptimizationMethodProvided.optGeneticContinuousModernPenal, _
-                 OptCtrl.OptimizationMethodProvided.optGeneticContinuousSLPSearch, _
-                 OptCtrl.OptimizationMethodProvided.optGeneticDiscreteSLPSearch, _
-                 OptCtrl.OptimizationMethodProvided.optGeneticDiscreteModernPenal
+            Case optMethodEnum.optMethodGAWithContinuousMPM, _
+                 optMethodEnum.optMethodGAWithContinuousSLP, _
+                 optMethodEnum.optMethodGAWithContinuousSQP, _
+                 optMethodEnum.optMethodGAWithContinuousMMFD
                 IsGAContinuousTypeMethod = True
             Case Else
                 IsGAContinuousTypeMethod = False

@@ -252,6 +252,10 @@ Partial Module Optimization
     End Enum
 
     Public Enum costperEnum
+        ''' <summary>
+        ''' No basis: what GetCostPerFromText gives for text it does not know.
+        ''' </summary>
+        costperNone = 0
         costperItem = 1
         costperTime = 2
         costperLength = 3
@@ -350,6 +354,19 @@ Partial Module Optimization
         opMethodGradeR = optMethodPenalty
         optVRDirection = optMethodPenalty
         opMethodGA = optMethodGA
+        ''' <summary>
+        ''' Names the advanced optimiser control window uses for the same methods: the four gradient
+        ''' methods, the genetic algorithm, and the genetic algorithm paired with a discrete method.
+        ''' </summary>
+        FeasibleDirections = optMethodMMFD
+        SequentialLinear = optMethodSLP
+        SequentialQuadratic = optMethodSQP
+        MinimumDeviation = optMethodPenalty
+        GeneticAlgorithm = optMethodGA
+        ConsecutiveDiscrete = optMethodGAWithContinuousMMFD
+        RealDiscrete = optMethodGAWithContinuousSQP
+        StochasticDiscrete = optMethodGAWithContinuousSLP
+        DiscreteBranchAndBound = optMethodGAWithContinuousMPM
         ''' <summary>
         ''' optMethodMin and optMethodMax bound the valid range 1 to 9. Values 5 and above involve
         ''' the genetic algorithm.

@@ -164,12 +164,44 @@ Partial Module Optimization
 
     ''' <summary>
     ''' Location codes of a pipe design requirement, stored as text in the constraint manager
-    ''' (-1 none).
+    ''' (-1 none), as GlobalMod.ParamLocationEnum numbers them.
     ''' </summary>
-    Public Const CONSTR_LOCATION_NONE As Integer = -1
-    Public Const CONSTR_LOCATION_INLET As Integer = 1
-    Public Const CONSTR_LOCATION_OUTLET As Integer = 2
-    Public Const CONSTR_LOCATION_OVERALL As Integer = 3
+    Public Const CONSTR_LOCATION_NONE As Integer = ParamLocationEnum.NA
+    Public Const CONSTR_LOCATION_INLET As Integer = ParamLocationEnum.Inlet
+    Public Const CONSTR_LOCATION_OUTLET As Integer = ParamLocationEnum.Outlet
+    Public Const CONSTR_LOCATION_OVERALL As Integer = ParamLocationEnum.Overall
+
+    ''' <summary>
+    ''' Text of a design requirement location as the design requirement grid shows it.
+    ''' </summary>
+    Public Function GetParamLocationText(ByVal Location As ParamLocationEnum) As String
+        Select Case Location
+            Case ParamLocationEnum.Inlet : Return "Inlet"
+            Case ParamLocationEnum.Outlet : Return "Outlet"
+            Case ParamLocationEnum.Overall : Return "Overall"
+            Case Else : Return "N/A"
+        End Select
+    End Function
+
+    ''' <summary>
+    ''' Reverse of GetParamLocationText; unknown text gives NA.
+    ''' </summary>
+    Public Function GetConstraintLocationValueFromText(ByVal LocationText As String) As Integer
+        For Location As Integer = ParamLocationEnum.Inlet To ParamLocationEnum.Overall
+            If GetParamLocationText(Location) = LocationText Then Return Location
+        Next Location
+        Return ParamLocationEnum.NA
+    End Function
+
+    ''' <summary>
+    ''' Reverse of GetConstraintMaxMinText; unknown text gives ConstraintUndefined.
+    ''' </summary>
+    Public Function GetConstraintMaxMinValueFromText(ByVal MaxMinText As String) As Integer
+        For MaxMin As Integer = ConstraintMinMaxEnum.ConstraintMin To ConstraintMinMaxEnum.ConstraintMax
+            If GetConstraintMaxMinText(MaxMin) = MaxMinText Then Return MaxMin
+        Next MaxMin
+        Return ConstraintMinMaxEnum.ConstraintUndefined
+    End Function
 
     ''' <summary>
     ''' Junction loss models (LossType): Cv 0, K 1 and Kv 7 as the check valve stores them.

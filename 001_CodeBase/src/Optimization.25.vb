@@ -268,6 +268,292 @@ Partial Module Optimization
         DESIGN_CASE_GENERAL = 0
     End Enum
 
+    ''' <summary>
+    ''' Pipe geometries (PipeObj.Geometry) tested by the duct sizing code.
+    ''' </summary>
+    Public Const ppCirc As Integer = PipeGeomEnum.pipeGeomCylindrical
+    Public Const ppRect As Integer = PipeGeomEnum.pipeGeomRectangular
+    Public Const RectangleGeometry As Integer = PipeGeomEnum.pipeGeomRectangular
+
+    ''' <summary>
+    ''' The node of the tree whose key (Name) is NameKey, searched at every level; Nothing when
+    ''' there is none.
+    ''' </summary>
+    Public Function FindTreeNodeByNameKey(ByVal Tree As System.Windows.Forms.TreeView, ByVal NameKey As String) As System.Windows.Forms.TreeNode
+        If Tree Is Nothing Then Return Nothing
+        Dim Found() As System.Windows.Forms.TreeNode = Tree.Nodes.Find(NameKey, True)
+        If Found.Length = 0 Then Return Nothing
+        Return Found(0)
+    End Function
+
+    ''' <summary>
+    ''' Field FieldNum (1-based) of a reference such as "material,size,type"; "" past the last.
+    ''' </summary>
+    Public Function GetFieldFromReference(ByVal FieldNum As Integer, ByVal Reference As String, ByVal SepType As sepTypeEnum) As String
+        If Reference Is Nothing Or FieldNum < 1 Then Return ""
+        Dim Fields() As String = Strings.Split(Reference, GetSepTypeCharacter(SepType))
+        If FieldNum > Fields.Length Then Return ""
+        Return Trim(Fields(FieldNum - 1))
+    End Function
+
+    ''' <summary>
+    ''' Grid combo list ("a|b|c") of Names(FirstIndex) to Names(LastIndex).
+    ''' </summary>
+    Public Function BuildFlexComboString(ByRef Names() As String, ByVal FirstIndex As Integer, ByVal LastIndex As Integer) As String
+        Dim ComboString As New System.Text.StringBuilder
+        For i As Integer = FirstIndex To LastIndex
+            If i > FirstIndex Then ComboString.Append("|")
+            ComboString.Append(Names(i))
+        Next i
+        Return ComboString.ToString
+    End Function
+
+    ''' <summary>
+    ''' Replaces the text of every cell of the grid that reads OldText (a renamed or deleted
+    ''' table) by NewText.
+    ''' </summary>
+    Public Sub ReplaceTextInGrid(ByVal Grid1 As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic, ByVal OldText As String, ByVal NewText As String)
+        With Grid1
+            For Row As Integer = 0 To .Rows - 1
+                For Col As Integer = 0 To .Cols - 1
+                    If .TextMatrix(Row, Col) = OldText Then .TextMatrix(Row, Col) = NewText
+                Next Col
+            Next Row
+        End With
+    End Sub
+
+    ''' <summary>
+    ''' Logs the current error (Err) with the routine it happened in, and clears it.
+    ''' </summary>
+    Public Sub ReportError(ByVal Location As String)
+        If Err.Number = 0 Then Exit Sub
+        WriteLog(New Exception(Location & ": " & Err.Description))
+        Err.Clear()
+    End Sub
+
+    ''' <summary>
+    ''' Scratch list of pipe numbers that SetLinkBasisPipes sorts the basis pipes by.
+    ''' </summary>
+    Private PipeTagArray() As Integer
+
+    ''' <summary>
+    ''' Junction types that can share a maximum cost group.
+    ''' </summary>
+    Public Const ObjTypePump As Integer = JunctionTypeEnum.PUMP
+    Public Const ObjTypeControlValve As Integer = JunctionTypeEnum.CONTROL_VALVE
+
+    ''' <summary>
+    ''' Kind of junction a cost group refers to: a pump (whose costs may be per configuration).
+    ''' </summary>
+    Public Enum ConfigType
+        CONFIG_NONE = 0
+        CONFIG_PUMP = JunctionTypeEnum.PUMP
+    End Enum
+
+    ''' <summary>
+    ''' Writes Insert into Original starting at column Position (1-based), over what is there,
+    ''' padding Original with spaces when it is shorter. Used to build column-aligned text.
+    ''' </summary>
+    Public Function InsertString(ByVal Original As String, ByVal Insert As String, ByVal Position As Integer) As String
+        If Original Is Nothing Then Original = ""
+        If Insert Is Nothing Then Insert = ""
+        If Position < 1 Then Position = 1
+        If Len(Original) < Position - 1 Then Original = Original & Space(Position - 1 - Len(Original))
+        Return Left(Original, Position - 1) & Insert & Mid(Original, Position + Len(Insert))
+    End Function
+
+    ''' <summary>
+    ''' Grid column and row under the mouse, for mouse handlers given the pointer position.
+    ''' </summary>
+    Public Function GridColForX(ByVal Grid1 As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic, ByVal X As Single) As Integer
+        Return Grid1.MouseCol
+    End Function
+
+    Public Function GridRowForY(ByVal Grid1 As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic, ByVal Y As Single) As Integer
+        Return Grid1.MouseRow
+    End Function
+
+    ''' <summary>
+    ''' Enables or disables an option button.
+    ''' </summary>
+    Public Sub EnableOptions(ByVal Opt As System.Windows.Forms.RadioButton, ByVal State As Boolean)
+        Opt.Enabled = State
+    End Sub
+
+    ''' <summary>
+    ''' Heat exchanger models (CJctHeatExch.HexType) that goals test: 0 an assigned heat rate,
+    ''' 1 to 6 designed exchangers, 7 and 8 a controlled discharge temperature, 10 a fixed temperature
+    ''' rise, 11 a fixed heat (enthalpy) rise.
+    ''' </summary>
+    Public Enum HeatExchangerTypeEnum
+        HexType_AssignedHeatRate = 0
+        ConstantHeatRate = 0
+        VariableHeatRate = 1
+        HexType_CalcRequiredQ_SpecTOut = 7
+        ConstantOutTempOffDesign = 7
+        HexType_FlowModel_SpecTOut_CalcQ = 8
+        ConstantSecFlowOutTempOffDesign = 8
+        FixedTempRise_FlowModel_QCalc = 10
+        DeltaTempOffDesign = 10
+        FixedEnthRise_FlowModel_QCalc = 11
+        DeltaEKOffDesign = 11
+    End Enum
+
+    ''' <summary>
+    ''' Group kinds as COMMON.GetGroupType reports them: -5 has subgroups, -4 holds no pipes or
+    ''' junctions, -3 has members missing in this scenario, -2 mixes pipes and junctions, -1 mixes
+    ''' junction types; 0 pipes only (a positive result is the one junction type all members share).
+    ''' </summary>
+    Public Const GroupTypeBase_WithSUB As Integer = -5
+    Public Const GroupTypeOccupied_NoJPPipes As Integer = -4
+    Public Const GroupTypeEmptyGroup As Integer = -3
+    Public Const GroupTypeBothJctAndPipe As Integer = -2
+    Public Const GroupTypeMultipleJctTypes As Integer = -1
+    Public Const GroupTypeUniformJctType As Integer = 0
+
+    ''' <summary>
+    ''' Junction types whose summary output a goal reads. The valve kinds this program has no
+    ''' junction for lie above MaxJctType.
+    ''' </summary>
+    Public Const jctTypePump As Integer = JunctionTypeEnum.PUMP
+    Public Const jctTypeControlValve As Integer = JunctionTypeEnum.CONTROL_VALVE
+    Public Const jctTypeHeatExchanger As Integer = JunctionTypeEnum.HEAT_EXCH
+    Public Const jctTypeTank As Integer = JunctionTypeEnum.TANK
+    Public Const jctTypeFlowOrPRControlValve As Integer = JunctionTypeEnum.MaxJctType + 1
+    Public Const jctTypeShutOffValve As Integer = JunctionTypeEnum.MaxJctType + 2
+    Public Const jctTypeEPControlValve As Integer = JunctionTypeEnum.MaxJctType + 3
+    Public Const jctTypeValveInc As Integer = JunctionTypeEnum.MaxJctType + 4
+
+    ''' <summary>
+    ''' Junction types whose summary tables design alerts are kept for: pumps, valves, heat
+    ''' exchangers and tanks. Valve kinds this program has no junction for lie above MaxJctType.
+    ''' </summary>
+    Public Const ojPC As Integer = JunctionTypeEnum.PUMP
+    Public Const ojCV As Integer = JunctionTypeEnum.CONTROL_VALVE
+    Public Const ojBypass As Integer = JunctionTypeEnum.VALVE
+    Public Const ojHPXN As Integer = JunctionTypeEnum.HEAT_EXCH
+    Public Const jttank As Integer = JunctionTypeEnum.TANK
+    Public Const ojEnergy As Integer = JunctionTypeEnum.MaxJctType + 1
+    Public Const ojPUMPCURVE As Integer = JunctionTypeEnum.MaxJctType + 2
+    Public Const ojSolidsPump As Integer = JunctionTypeEnum.MaxJctType + 3
+
+    ''' <summary>
+    ''' An output parameter name without its "Maximum"/"Minimum" words (and, for
+    ''' StripAvgMaxMinWords, "Average"), as design alerts name the parameter they watch.
+    ''' </summary>
+    Public Function StripMaxMinWords(ByVal ParamName As String) As String
+        Return StripWords(ParamName, {"Maximum", "Minimum", "Max", "Min"})
+    End Function
+
+    Public Function StripAvgMaxMinWords(ByVal ParamName As String) As String
+        Return StripWords(ParamName, {"Average", "Maximum", "Minimum", "Avg", "Max", "Min"})
+    End Function
+
+    Private Function StripWords(ByVal Text As String, ByVal Words() As String) As String
+        If Text Is Nothing Then Return ""
+        Dim Kept As New List(Of String)
+        For Each Word As String In Text.Split(" "c)
+            If Len(Word) > 0 AndAlso Array.IndexOf(Words, Word) < 0 Then Kept.Add(Word)
+        Next
+        Return String.Join(" ", Kept)
+    End Function
+
+    ''' <summary>
+    ''' Number of cost report parameters (CostReportOutputParams is filled 1 to 23 by OUTPUT).
+    ''' </summary>
+    Public Const NumCostRptParams As Integer = 23
+
+    ''' <summary>
+    ''' Exchanges two values.
+    ''' </summary>
+    Public Sub SwapLongs(ByRef Value1 As Integer, ByRef Value2 As Integer)
+        Dim Temp As Integer = Value1
+        Value1 = Value2
+        Value2 = Temp
+    End Sub
+
+    ''' <summary>
+    ''' Fills the list with the tree's node texts, top to bottom, each indented by its depth, so
+    ''' that the tree can be copied or written out as lines.
+    ''' </summary>
+    Public Sub TransferTreeViewToListBox(ByVal Tree As System.Windows.Forms.TreeView, ByVal List As AFTListBox)
+        List.BindStart()
+        List.AFTList.Clear()
+        AddTreeNodesToList(Tree.Nodes, List)
+        List.BindEnd()
+    End Sub
+
+    Private Sub AddTreeNodesToList(ByVal Nodes As System.Windows.Forms.TreeNodeCollection, ByVal List As AFTListBox)
+        For Each Node As System.Windows.Forms.TreeNode In Nodes
+            List.AFTListAdd(Space(4 * Node.Level) & Node.Text)
+            AddTreeNodesToList(Node.Nodes, List)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Text that names a pump configuration in a pump's cost reference: the configuration name in
+    ''' brackets, after the pump's name.
+    ''' </summary>
+    Public Function BuildPumpConfigReferToText(ByVal PumpConfig As CPumpConfiguration) As String
+        If PumpConfig Is Nothing Then Return ""
+        Return "(" & Trim(PumpConfig.ConfigName) & ")"
+    End Function
+
+    ''' <summary>
+    ''' Splits "pump name (configuration)" into the name (left in NameText) and the configuration
+    ''' part as BuildPumpConfigReferToText writes it, brackets included; ConfigText is "" when
+    ''' there is none.
+    ''' </summary>
+    Public Sub SplitPumpConfigRefersTo(ByRef NameText As String, ByRef ConfigText As String)
+        Dim Whole As String = Trim(NameText)
+        Dim OpenPos As Integer = InStrRev(Whole, " (")
+        ConfigText = ""
+        If OpenPos > 0 AndAlso Strings.Right(Whole, 1) = ")" Then
+            ConfigText = Mid(Whole, OpenPos + 1)
+            NameText = Trim(Strings.Left(Whole, OpenPos - 1))
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Bounds for CheckParameterMagnitude, as GlobalMod.magnitudeValueTypeEnum numbers them:
+    ''' greater than 0, no lower bound, no upper bound.
+    ''' </summary>
+    Public Const magnitudeNonZeroPositive As Integer = magnitudeValueTypeEnum.magnitudeGreaterThan
+    Public Const magnitudeNoRestriction As Integer = magnitudeValueTypeEnum.magnitudeNoMinimum
+    Public Const magnitudeNotNumeric As Integer = magnitudeValueTypeEnum.magnitudeNoMaximum
+
+    ''' <summary>
+    ''' Special condition (SpecialCondition) of a closed pipe or junction.
+    ''' </summary>
+    Public Const PipeIsClosed As Integer = SpecialconditionEnum.SpecialCondition_Closed
+    Public Const JctIsClosed As Integer = SpecialconditionEnum.SpecialCondition_Closed
+
+    ''' <summary>
+    ''' Lowest optimization flag of an object sized with the design case (GlobalMod.optlevelEnum).
+    ''' </summary>
+    Public Const optobjDesignCase As Integer = optlevelEnum.optlevelDependentDesignCase
+
+    ''' <summary>
+    ''' Number of the base scenario.
+    ''' </summary>
+    Public Const FirstScenarioNumber As Integer = 1
+
+    ''' <summary>
+    ''' A number as the sizing window shows it in a text box.
+    ''' </summary>
+    Public Function ConvertToString(ByVal Value As Double) As String
+        Return ToSTR(Value)
+    End Function
+
+    ''' <summary>
+    ''' Sorts Values(1) to Values(Count) in place.
+    ''' </summary>
+    Public Sub Sort_Double_Array(ByRef Values() As Double, ByVal Count As Integer, ByVal SortOrder As sortEnum)
+        If Count < 2 Then Exit Sub
+        Array.Sort(Values, 1, Count)
+        If SortOrder = sortEnum.sortDescending Then Array.Reverse(Values, 1, Count)
+    End Sub
+
 End Module
 
 Partial Public Module UnitsConversion
@@ -288,4 +574,27 @@ Partial Public Module UnitsConversion
     End Enum
 
     Public Const UnitOrder_Tempdiff As Integer = 26
+End Module
+
+''' <summary>
+''' Cross-section of a pipe material (CPipeMaterial.Geometry), as GlobalMod.PipeGeomEnum numbers it;
+''' this program has no trapezoidal channels, so Trapezoidal matches no material.
+''' </summary>
+Public Enum GeometryType
+    Round = PipeGeomEnum.pipeGeomCylindrical
+    RectangularBox = PipeGeomEnum.pipeGeomRectangular
+    Trapezoidal = PipeGeomEnum.pipeGeomLast + 1
+End Enum
+
+''' <summary>
+''' Reporting of errors caught by the design alert manager's error handlers.
+''' </summary>
+Public Module ExceptionReporting
+    ''' <summary>
+    ''' Logs the current error (Err) with the routine it happened in, and clears it.
+    ''' </summary>
+    Public Sub PublishExceptions(ByVal Location As String)
+        WriteLog(New Exception(Location & ": " & Err.Description))
+        Err.Clear()
+    End Sub
 End Module

@@ -4,6 +4,33 @@ Option Explicit On
 Partial Friend Class OrificeForm
     Inherits System.Windows.Forms.Form
 
+    ''' <summary>
+    ''' The resistance curve loss model: the curve tabs and the Constants button are shown, the
+    ''' loss box hidden, and the stored curve drawn. A user change (not a load) checks the
+    ''' custom list and keeps only a polynomial or XY interpolation fit.
+    ''' </summary>
+    Private Sub OPT_Loss_ResistanceCurve_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OPT_Loss_ResistanceCurve.CheckedChanged
+        If EXE_Mode Then On Error Resume Next
+        If Not OPT_Loss_ResistanceCurve.Checked Then Exit Sub
+
+        If Not LoadFlag Then
+            ChkCustomVal(CMB_CustomList)
+            If FormJctObj.SpecificJunctionType.CurveFitType < curvefittypeEnums.curvefittypePolynomial Or FormJctObj.SpecificJunctionType.CurveFitType > curvefittypeEnums.curvefittypeXYInterpolation Then FormJctObj.SpecificJunctionType.CurveFitType = curvefittypeEnums.curvefittypePolynomial
+        End If
+
+        TAB_Curve.Visible = True
+        TAB_Curve_Graph.TabVisible = True
+        LossControlArrangement(Me, 1)
+        DisplaySpecWinCurveData(Me, FormJctObj, 0)
+
+        With BTN_Constants
+            If .Visible And .Enabled And Not LoadFlag Then .Focus() : ButtonFlash(True)
+        End With
+
+        If HighlightOn = -1 Then Call ToggleHighlightTwice()
+
+    End Sub
+
     Private Sub ButtonFlash(ByRef State As Boolean)
 
         'Blink the 'Constants' button to notfiy that information button is accessable
@@ -422,6 +449,47 @@ ShowErrMessage:
         If bError Then DataOnCloseOK = 0
 
     End Function
+    ''' <summary>
+    ''' Checks the flow area (or diameter) typed, offering a negative entry back with its sign
+    ''' flipped and clearing a zero or unreadable one, then recomputes the area ratios.
+    ''' </summary>
+    Private Sub TXT_FlowArea_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles TXT_FlowArea.Leave
+        Dim Msg As String
+
+        If EXE_Mode Then On Error Resume Next
+
+        If Len(TXT_FlowArea.Text) = 0 Then Exit Sub
+
+        If Not IsNumeric(TXT_FlowArea.Text) Then
+            Msg = "Only real numbers are allowed for orifice flow areas. Please enter a new flow area."
+            GoTo Restart
+        End If
+
+        TXT_FlowArea.Text = ToSTR(CSingle(TXT_FlowArea.Text, False, False))
+        If CSingle(TXT_FlowArea.Text, False, False) <= 0 Then
+            Msg = "Negative or zero orifice flow areas are not physically meaningful. Please enter a flow area that has a positive value."
+            GoTo Restart
+        End If
+
+        FindAreaDimensions()
+        Exit Sub
+
+Restart:
+        MsgBox(Msg, MsgBoxStyle.Exclamation, AFTAppName)
+        With TXT_FlowArea
+            If IsNumeric(.Text) AndAlso CSingle(.Text, False, False) < 0 Then
+                .Text = ToSTR(-CSingle(.Text, False, False))
+            Else
+                .Text = ""
+            End If
+            .Focus()
+            .SelectionStart = 0
+            .SelectionLength = Len(.Text)
+        End With
+        CloseFormFlag = False
+
+    End Sub
+
     Private Sub FindAreaDimensions()
         ' begin Find Area Dimensions
 

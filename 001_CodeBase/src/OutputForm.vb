@@ -96,6 +96,15 @@ Partial Friend Class OutputForm
 
     'Local Variables
     Public TransientFileDataType As Integer
+    ''' <summary>
+    ''' The tolerance types of the solution control (SolutionData.FlowType, PressureType, ...) as
+    ''' the step-change check reads them: Unknown is the absolute-only type (0), which has no
+    ''' relative tolerance to tighten; 1 to 3 use the relative tolerance.
+    ''' </summary>
+    Private Enum SolnVarType
+        Unknown = 0
+    End Enum
+
     ''' <summary>TransientFileDataType: the last solution at all its times, or the time ranges in TransientFileData.</summary>
     Friend Enum TransientFileTypes
         TransientFile_LastSolution = 0

@@ -234,7 +234,7 @@ Partial Friend Class OutputPreferenceForm
                 ScenarioMgr.AddToSelectedScenarios(CInt(.RowData(i)))
             Next
         End With
-        Dim SelectedScenarioForm As New SelectScenarioForm
+        Dim SelectedScenarioForm As New SelectScenario_Form
         SelectedScenarioForm.ShowDialog(Me)
         If SelectedScenarioForm.DialogResult = System.Windows.Forms.DialogResult.Cancel Then Exit Sub
         With GRD_ScenarioColors

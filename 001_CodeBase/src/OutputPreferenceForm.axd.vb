@@ -209,11 +209,11 @@ Partial Friend Class OutputPreferenceForm
         Dim index As Integer
         With CMB_TimeFormat
             Call .BindStart()
-            For index = 1 To UnitFamily(UNIT_TIME).NumUnits
+            For index = 1 To UnitFamily(TIME_UNITS).NumUnits
                 ' Only units with normal status are offered. Item data is the unit's index in
                 ' UnitFamily.
-                If UnitFamily(UNIT_TIME).UnitType(index).Status = UT_STATUS_NORMAL Then
-                    Call .AFTListAdd(UnitFamily(UNIT_TIME).UnitType(index).Name, index)
+                If UnitFamily(TIME_UNITS).UnitType(index).Status = UNITS.unitstatusEnum.unitstatusActive Then
+                    Call .AFTListAdd(UnitFamily(TIME_UNITS).UnitType(index).Name, index)
                 End If
             Next index
             ' These number-format entries reuse item data 1 to 3, overlapping the unit indices
@@ -222,7 +222,7 @@ Partial Friend Class OutputPreferenceForm
                 Call .AFTListAdd(GetNumberFormatTextFromIndex(index), index)
             Next index
             Call .BindEnd()
-            .SelectedItem = .AFTList((Find_ComboBox_ListIndex(CMB_TimeFormat, ParameterData.PreferredUnits(PREF_UNIT_TIME), False, False)))
+            .SelectedItem = .AFTList((Find_ComboBox_ListIndex(CMB_TimeFormat, ParameterData.PreferredUnits(TIME_UNITS), False, False)))
             ' If the preferred time unit is not in the list, the first entry is selected.
             If .SelectedIndex = -1 Then .SelectedItem = .AFTList(0)
         End With

@@ -44,7 +44,7 @@ Friend Class PCFObject
     ''' <summary>
     ''' Junction type chosen by the user for this component, -1 when none was chosen.
     ''' </summary>
-    Friend PCFObjectTypeOverride As Integer = -1
+    Friend Property PCFObjectTypeOverride As Integer = -1
     Friend PCFOriginalType As String = ""
     Friend PCFPoints As New List(Of PCFPoint)
     Friend PCFProperties As New List(Of PCFProperty)
@@ -299,31 +299,50 @@ Friend Class PCFObjects
     End Sub
 
     ''' <summary>
-    ''' Where two consecutive components do not meet (a gap between the end of one and the start
-    ''' of the next), a pipe is made to close the gap.
+    ''' Fittings become junctions, and two junctions need a pipe between them. Where two fittings
+    ''' meet at an end point that no pipe reaches, a pipe is made from the centre of one to the
+    ''' centre of the other.
     ''' </summary>
     Friend Sub MakeExtraPipes()
-        Dim Extras As New List(Of KeyValuePair(Of Integer, PCFObject))
-        For i As Integer = 0 To Count - 2
-            Dim E1 As PCFPoint = Item(i).PCFPointEnd
-            Dim S2 As PCFPoint = Item(i + 1).PCFPointStart
-            If E1 Is Nothing OrElse S2 Is Nothing Then Continue For
-            If E1.CompareToClose(S2) = 0 Then Continue For
-            ' Only a gap touching neither component elsewhere is bridged.
-            If Item(i).PCFPointStart.CompareToClose(S2) = 0 Then Continue For
-            Dim Pipe As New PCFObject(PCFObjectTypeEnum.Pipe)
-            Pipe.PCFOriginalType = "PIPE"
-            Pipe.PCFPoints.Add(E1.Copy("END-POINT"))
-            Pipe.PCFPoints.Add(S2.Copy("END-POINT"))
-            Pipe.PropDiameter = Item(i).PropDiameter
-            Pipe.PropDiameterUnits = Item(i).PropDiameterUnits
-            Pipe.PropLengthUnits = CoordUnits
-            Pipe.PCFMisc = "Generated to join " & Item(i).PCFOriginalType & " and " & Item(i + 1).PCFOriginalType
-            Extras.Add(New KeyValuePair(Of Integer, PCFObject)(i + 1, Pipe))
+        Dim Fittings As New List(Of PCFObject)
+        Dim PipeEnds As New List(Of PCFPoint)
+        For Each Obj As PCFObject In Me
+            If Obj.PCFObjectType = PCFObjectTypeEnum.Pipe Then
+                If Obj.PCFPointStart IsNot Nothing Then
+                    PipeEnds.Add(Obj.PCFPointStart)
+                    PipeEnds.Add(Obj.PCFPointEnd)
+                End If
+            ElseIf Obj.PCFPoints.Count > 0 Then
+                Fittings.Add(Obj)
+            End If
         Next
-        For j As Integer = Extras.Count - 1 To 0 Step -1
-            Insert(Extras(j).Key, Extras(j).Value)
+
+        Dim Extras As New List(Of PCFObject)
+        For i As Integer = 0 To Fittings.Count - 2
+            For j As Integer = i + 1 To Fittings.Count - 1
+                For Each P1 As PCFPoint In Fittings(i).PCFPoints
+                    If P1.PointName = "CENTRE-POINT" Then Continue For
+                    Dim Shared As Boolean = False
+                    For Each P2 As PCFPoint In Fittings(j).PCFPoints
+                        If P2.PointName <> "CENTRE-POINT" AndAlso P1.CompareToClose(P2) = 0 Then Shared = True
+                    Next
+                    If Not Shared Then Continue For
+                    If PipeEnds.Exists(Function(P As PCFPoint) P.CompareToClose(P1) = 0) Then Continue For
+                    Dim Pipe As New PCFObject(PCFObjectTypeEnum.Pipe)
+                    Pipe.PCFOriginalType = "PIPE"
+                    Pipe.PCFPoints.Add(Fittings(i).PCFPointCenter.Copy("END-POINT"))
+                    Pipe.PCFPoints.Add(Fittings(j).PCFPointCenter.Copy("END-POINT"))
+                    Pipe.PropDiameter = If(Fittings(i).PropDiameter > 0, Fittings(i).PropDiameter, Fittings(j).PropDiameter)
+                    Pipe.PropDiameterUnits = If(Fittings(i).PropDiameterUnits <> "", Fittings(i).PropDiameterUnits, BoreUnits)
+                    Pipe.PropLengthUnits = CoordUnits
+                    Pipe.PCFMisc = "Generated to join " & Fittings(i).PCFOriginalType & " and " & Fittings(j).PCFOriginalType
+                    Extras.Add(Pipe)
+                    PipeEnds.Add(P1)
+                    Exit For
+                Next
+            Next
         Next
+        AddRange(Extras)
     End Sub
 
     ''' <summary>

@@ -64,6 +64,15 @@ Partial Friend Class PipeForm
     ' ParameterData.PreferredUnits entry of thicknesses (diameter units, as CMB_ThicknessUnits).
     Private Const ThicknessPTypeIndex As Integer = DIAMETER_UNITS
 
+    ' The grid heat transfer models as ConfigureHeatTransferTab names them: the pipe segment
+    ' (conduction through solid layers) model and the one with a hollow outer layer and heat
+    ' flux.
+    Private Enum HeatTransferModelEnum
+        ModelPipeSegment = HTMHTCoeffHFix
+        ModelConductionSolid = HTMHTCoeffHFix
+        ModelConductionHollow = HTMHTcoeffHFixedHT
+    End Enum
+
     ' Sizing and cost levels of OptimizeFlag (GlobalMod.optlevelEnum) for the option pairs of
     ' TransferOptimizationData.
     Private Enum PipeOptimizeEnum

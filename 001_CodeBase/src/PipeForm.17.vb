@@ -376,10 +376,10 @@ ExitFunction:
                     ' An empty source still gets one blank entry so that AFTList(0) exists when
                     ' the selection is set.
                     If NumAvail <= 0 Then
-                        .AFTListAdd("")
+                        .AFTListAdd("", 0)
                     Else
                         For i = 1 To NumAvail
-                            .AFTListAdd(NameList(i))
+                            .AFTListAdd(NameList(i), i)
                             If NameList(i) = NameDataSource Then
                                 SelectedIndex = i - 1
                             End If
@@ -396,17 +396,17 @@ ExitFunction:
                     Call Sort_String_Array(NameList, NumAvail)
 
                     If NumAvail <= 0 Then
-                        .AFTListAdd("")
+                        .AFTListAdd("", 0)
                     Else
                         For i = 1 To NumAvail
-                            .AFTListAdd(NameList(i))
+                            .AFTListAdd(NameList(i), i)
                             If NameList(i) = NameDataSource Then
                                 SelectedIndex = i - 1
                             End If
                         Next i
                     End If
                 Case 0
-                    .AFTListAdd("")
+                    .AFTListAdd("", 0)
             End Select
             .BindEnd()
             .SelectedItem = .AFTList(SelectedIndex)

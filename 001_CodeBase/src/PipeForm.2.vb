@@ -2,6 +2,8 @@ Imports C1.Win.C1FlexGrid
 
 Partial Friend Class PipeForm
 	Inherits System.Windows.Forms.Form
+	' Set by the first disposing call of Dispose.
+	Private bb As Boolean
 
     ''' <summary>
     ''' Upper bound 5 gives six elements, indices 0 to 5, all False at first.

@@ -249,7 +249,7 @@ Partial Friend Class PipeForm
 				
 				If Change = False Then
 					
-					CMB_FrictionUnits.AFTListAdd(SolutionUnits)
+					CMB_FrictionUnits.AFTListAdd(SolutionUnits, -1)
 					Change = Change_ComboBox_ListIndex(CMB_FrictionUnits, SolutionUnits)
 					
 				End If
@@ -270,7 +270,7 @@ Partial Friend Class PipeForm
 				
 				If Change = False Then
 					
-					CMB_FrictionUnits.AFTListAdd(SolutionUnits)
+					CMB_FrictionUnits.AFTListAdd(SolutionUnits, -1)
 					Change = Change_ComboBox_ListIndex(CMB_FrictionUnits, SolutionUnits)
 					
 				End If

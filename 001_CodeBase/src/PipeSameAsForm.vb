@@ -20,6 +20,23 @@ Partial Friend Class PipeSameAsForm
 	''' </summary>
 	Private Const ObjectIndexCurrent As Integer = 0
 	
+	' Choices of the pipe global edit combos (GlobalMod.gePipeGridComboListEnum) as this form's
+	' grid events name them.
+	Private Const gePipeNoChange As Integer = gePipeGridComboListEnum.gePipeGridComboReplace
+	Private Const gePipeAdd As Integer = gePipeGridComboListEnum.gePipeGridComboAdd
+	Private Const gePipeApplyToggle As Integer = gePipeGridComboListEnum.gePipeGridComboApply
+	Private Const gePipeConvect As Integer = gePipeGridComboListEnum.gePipeGridComboHTConvection
+	Private Const gePipeCond As Integer = gePipeGridComboListEnum.gePipeGridComboHTConductivity
+	Private Const geThickness As Integer = gePipeGridComboListEnum.gePipeGridComboHTThickness
+	Private Const geCalcArea As Integer = gePipeGridComboListEnum.gePipeGridComboHTAreaRatio
+	Private Const geClearHT As Integer = gePipeGridComboListEnum.gePipeGridComboRemove
+	
+	' ShowNameNum of a pipe that shows nothing on the workspace.
+	Private Const psShowNothing As Integer = 0
+	
+	' RowData of the grid's section header rows (AddGEGridRow gives them 0).
+	Private Const notpartofrecset As Integer = 0
+	
 	Private mvarTempPipe As CPipe
 	Private mvarTempJct As CJctCommon
 	
@@ -402,7 +419,7 @@ Partial Friend Class PipeSameAsForm
                                     HasEmptyString = 1
                                 End If
                             Case GlobalMod.geEditGridComboBoxesEnum.gePipeDesignLimitsCombo
-                                If PipeObj(ObjectIndexCurrent).NumDesignAlerts() = 0 Then
+                                If PipeObj(ObjectIndexCurrent).NumDesignAlerts = 0 Then
                                     HasEmptyString = 1
                                 End If
 
@@ -502,7 +519,7 @@ Partial Friend Class PipeSameAsForm
                                     HasEmptyString = 1
                                 End If
                             Case GlobalMod.geEditJctGridComboBoxesEnum.geJctDesignLimitsCombo
-                                If JctObj(ObjectIndexCurrent).NumDesignAlerts() = 0 Then
+                                If JctObj(ObjectIndexCurrent).NumDesignAlerts = 0 Then
                                     HasEmptyString = 1
                                 End If
 

@@ -488,6 +488,106 @@ Partial Friend Class PressureJctForm
 	''' <summary>
 	''' F2 is sent twice, and only when loading has finished.
 	''' </summary>
+    ''' <summary>
+    ''' F2 toggles the highlighting of the inputs the junction needs; F5 (with Ctrl and/or Shift)
+    ''' jumps to the next or previous junction, F1 opens help; Ctrl+K does nothing here.
+    ''' </summary>
+    Private Sub PressureJctForm_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+        Dim KeyCode As Integer = eventArgs.KeyCode
+        Dim InvColor As System.Drawing.Color
+
+        If EXE_Mode Then On Error Resume Next
+
+        Select Case KeyCode
+
+            Case System.Windows.Forms.Keys.F2
+                ' HighlightOn flips between 0 and -1 (False and True).
+                HighlightOn = Not HighlightOn
+                If HighlightOn <> ParameterData.Highlight Then
+                    Call FORMMDI.MNU_OptionsHighlight(True)
+                End If
+
+                If HighlightOn = True Then
+                    InvColor = GetHighlightColor()
+                Else
+                    InvColor = System.Drawing.SystemColors.Window
+                End If
+                TXT_Elevation.BackColor = InvColor
+                TXT_Pressure.BackColor = InvColor
+            Case Else
+                If eventArgs.Modifiers = System.Windows.Forms.Keys.Control And eventArgs.KeyCode = System.Windows.Forms.Keys.K Then
+                    Exit Sub
+                End If
+
+        End Select
+
+    End Sub
+
+	''' <summary>
+	''' Column headings and row numbers of the two transient grids: time in the preferred time
+	''' units and the pressure, either in the pressure units chosen or as a percent of steady
+	''' state.
+	''' </summary>
+	Private Sub LoadTransientGridHeaders()
+		Dim Grid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
+		Dim I As Integer
+		
+		If EXE_Mode Then On Error Resume Next
+		
+		For Each Grid In New C1.Win.C1FlexGrid.Classic.C1FlexGridClassic() {GRD_TransientData_FirstTransient, GRD_TransientData_SecondTransient}
+			CommonControls.SetGridMaxRows(Grid, 1)
+			With Grid
+				.Cols = 3
+				.RowHeight(0) = 30
+				.TextMatrix(0, 0) = "Data" & vbCrLf & "Point"
+				.TextMatrix(0, 1) = "Time" & vbCrLf & "(" & ParameterData.PreferredUnits(TIME_UNITS) & ")"
+				If CommonControls.GetOption(FRM_TransientData, -1) = 0 Then
+					.TextMatrix(0, 2) = "Pressure" & vbCrLf & "(" & CMB_PressureUnits.Text & ")"
+				Else
+					.TextMatrix(0, 2) = "% Pressure of" & vbCrLf & "Steady State"
+				End If
+				For I = 1 To .Rows - 1
+					.TextMatrix(I, 0) = ToSTR(I)
+				Next I
+				.FixedAlignment(0) = C1.Win.C1FlexGrid.Classic.AlignmentSettings.flexAlignCenterBottom
+				.FixedAlignment(1) = C1.Win.C1FlexGrid.Classic.AlignmentSettings.flexAlignCenterBottom
+				.FixedAlignment(2) = C1.Win.C1FlexGrid.Classic.AlignmentSettings.flexAlignCenterBottom
+				.ColAlignment(0) = C1.Win.C1FlexGrid.Classic.AlignmentSettings.flexAlignCenterBottom
+				.ColAlignment(1) = C1.Win.C1FlexGrid.Classic.AlignmentSettings.flexAlignRightBottom
+				.ColAlignment(2) = C1.Win.C1FlexGrid.Classic.AlignmentSettings.flexAlignRightBottom
+			End With
+			SizeGridGenericTopBottomRowsOnly(Grid, 10, 0)
+		Next Grid
+		
+	End Sub
+	
+	''' <summary>
+	''' Takes the grid of transient Index (0 first, 1 second) into the junction and shows it in
+	''' the quick graph.
+	''' </summary>
+	Private Sub UpdateTransGraph(ByRef Index As Integer)
+		Dim Grid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
+		
+		If EXE_Mode Then On Error Resume Next
+		
+		If Index = 0 Then
+			Grid = GRD_TransientData_FirstTransient
+		Else
+			Grid = GRD_TransientData_SecondTransient
+		End If
+		
+		FormJctObj.JPresKnown.ClearAllTransientData(Index, False)
+		Call FormJctObj.JPresKnown.TransientData(Index).TransferDataFromGrid(Grid, 1, 1, 1, 0)
+		With FormJctObj.JPresKnown.TransientData(Index)
+			If .NumDataPoints > 0 Then
+				.XUnits = Grid.TextMatrix(0, 1)
+				.YUnits(1) = Grid.TextMatrix(0, 2)
+				CommonControls.DisplayQuickGraphData(Me, FormJctObj.JPresKnown.TransientData(Index), "", "", "Junction J" & ToSTR(FormJctObj.Number) & " Transient Data", 0, "", "", "", 1, -1, 100000, -1, -1)
+			End If
+		End With
+		
+	End Sub
+	
 	Private Sub ToggleHighlightTwice()
 		If LoadFlag = False Then
 			PressureJctForm_KeyDown(Me, New System.Windows.Forms.KeyEventArgs(System.Windows.Forms.Keys.F2))

@@ -55,24 +55,6 @@ Module PropertyFormsCommon
     End Function
 
     ''' <summary>
-    ''' As EnableTextBox for a combo box: enabling always sets Enabled True; disabling greys the
-    ''' box and clears Enabled only when SetEnable is True.
-    ''' </summary>
-    Public Sub EnableComboBox(ByVal Combo1 As System.Windows.Forms.ComboBox, Optional ByVal State As Boolean = True, Optional ByVal SetEnable As Boolean = False)
-
-        With Combo1
-            If State Then
-                .Enabled = True
-                .BackColor = System.Drawing.SystemColors.Window
-            Else
-                .BackColor = System.Drawing.SystemColors.Control
-                If SetEnable Then .Enabled = False
-            End If
-        End With
-
-    End Sub
-
-    ''' <summary>
     ''' Reports an error no handler expected, naming the routine it happened in.
     ''' </summary>
     Public Sub UnexpectedErrorMessage(ByVal RoutineName As String)

@@ -3,6 +3,8 @@ Partial Friend Class PumpForm
     Implements JUNCTION.iCommonJunctionForm
     Implements JUNCTION.iSpecWinCurveData
     Implements JUNCTION.iCommonJunctionTransientform
+    ' Set by the first disposing call of Dispose.
+    Private bf As Boolean
 
     ''' <summary>
     ''' Because of this attribute, the debugger steps over the constructor unless Just My Code is

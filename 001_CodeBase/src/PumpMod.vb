@@ -54,6 +54,241 @@ Module PUMPMod
     ''' <summary>
     ''' Values not listed return Nothing, unlike DerateMethodText, which returns an empty string.
     ''' </summary>
+    ''' <summary>
+    ''' Base-10 logarithm.
+    ''' </summary>
+    Function log10(ByVal X As Double) As Double
+        log10 = System.Math.Log10(X)
+    End Function
+
+    ' The pump's control-if-exceeded choice (CJctPump.ControlIfExceeded): 0 always, 1 only above
+    ' the setting, 2 only below it. The form gives -1 when no choice is checked: such a pump never
+    ' controls.
+    Public Enum EvaluateFlag
+        evaluateOff = -1
+    End Enum
+
+    ' The real roots of Consts(0) + Consts(1) X + ... + Consts(Order) X^Order, in rising order.
+    ' Each root of the derivative splits the line into stretches where the polynomial is
+    ' monotonic, so each stretch holds at most one root, found by halving to Tolerance.
+    Private Function PolyRealRoots(ByVal Consts() As Double, ByVal Order As Integer, ByVal Tolerance As Double, ByVal RelativeTolerance As Boolean) As System.Collections.Generic.List(Of Double)
+        Dim Roots As New System.Collections.Generic.List(Of Double)
+        Dim i As Integer
+        Dim Bound As Double
+        Dim Scale As Double
+
+        Do While Order > 0 AndAlso Consts(Order) = 0
+            Order = Order - 1
+        Loop
+        If Order < 1 Then Return Roots
+        If Order = 1 Then
+            Roots.Add(-Consts(0) / Consts(1))
+            Return Roots
+        End If
+
+        Dim Deriv(Order - 1) As Double
+        For i = 1 To Order
+            Deriv(i - 1) = i * Consts(i)
+        Next i
+        Dim Turns As System.Collections.Generic.List(Of Double) = PolyRealRoots(Deriv, Order - 1, Tolerance, RelativeTolerance)
+
+        ' Cauchy's bound: every root lies within 1 + max |Consts(i) / Consts(Order)|.
+        For i = 0 To Order - 1
+            Bound = System.Math.Max(Bound, System.Math.Abs(Consts(i) / Consts(Order)))
+            Scale = System.Math.Max(Scale, System.Math.Abs(Consts(i)))
+        Next i
+        Bound = Bound + 1
+        Scale = System.Math.Max(Scale, System.Math.Abs(Consts(Order))) * 0.000000000001
+
+        Dim Points As New System.Collections.Generic.List(Of Double)
+        Points.Add(-Bound)
+        For Each T As Double In Turns
+            If T > -Bound And T < Bound Then Points.Add(T)
+        Next T
+        Points.Add(Bound)
+
+        For i = 0 To Points.Count - 2
+            Dim Lower As Double = Points(i)
+            Dim Upper As Double = Points(i + 1)
+            Dim FLower As Double = PolyValue(Consts, Order, Lower)
+            Dim FUpper As Double = PolyValue(Consts, Order, Upper)
+            If System.Math.Abs(FLower) <= Scale Then
+                If Roots.Count = 0 OrElse Roots(Roots.Count - 1) <> Lower Then Roots.Add(Lower)
+            ElseIf System.Math.Abs(FUpper) > Scale And System.Math.Sign(FLower) <> System.Math.Sign(FUpper) Then
+                For Iteration As Integer = 1 To 200
+                    Dim Middle As Double = (Lower + Upper) / 2
+                    Dim FMiddle As Double = PolyValue(Consts, Order, Middle)
+                    If System.Math.Sign(FMiddle) = System.Math.Sign(FLower) Then
+                        Lower = Middle
+                        FLower = FMiddle
+                    Else
+                        Upper = Middle
+                    End If
+                    If RelativeTolerance Then
+                        If Upper - Lower <= Tolerance * System.Math.Max(1, System.Math.Abs(Middle)) Then Exit For
+                    ElseIf Upper - Lower <= Tolerance Then
+                        Exit For
+                    End If
+                Next Iteration
+                Roots.Add((Lower + Upper) / 2)
+            End If
+            If i = Points.Count - 2 AndAlso System.Math.Abs(FUpper) <= Scale Then Roots.Add(Upper)
+        Next i
+        Return Roots
+    End Function
+
+    Private Function PolyValue(ByVal Consts() As Double, ByVal Order As Integer, ByVal X As Double) As Double
+        Dim Value As Double = 0
+        For i As Integer = Order To 0 Step -1
+            Value = Value * X + Consts(i)
+        Next i
+        Return Value
+    End Function
+
+    ' The real roots of the polynomial, the ones that meet the sign asked for first, each group in
+    ' order of distance from xGuess; SatisfyCount tells how many meet it.
+    Private Function RankedRoots(ByRef Consts() As Single, ByVal Order As Integer, ByVal xGuess As Single, ByVal PositiveOnly As Boolean, ByVal NegativeOnly As Boolean, ByVal RelativeTolerance As Boolean, ByVal Tolerance As Single, ByRef SatisfyCount As Integer) As System.Collections.Generic.List(Of Double)
+        Dim C(Order) As Double
+        For i As Integer = 0 To Order
+            C(i) = Consts(i)
+        Next i
+        Dim Roots As System.Collections.Generic.List(Of Double) = PolyRealRoots(C, Order, System.Math.Max(Tolerance, 0.000000000001), RelativeTolerance)
+        Dim Good As New System.Collections.Generic.List(Of Double)
+        Dim Bad As New System.Collections.Generic.List(Of Double)
+        For Each R As Double In Roots
+            If (PositiveOnly And R <= 0) Or (NegativeOnly And R >= 0) Then
+                Bad.Add(R)
+            Else
+                Good.Add(R)
+            End If
+        Next R
+        Good.Sort(Function(A As Double, B As Double) System.Math.Abs(A - xGuess).CompareTo(System.Math.Abs(B - xGuess)))
+        Bad.Sort(Function(A As Double, B As Double) System.Math.Abs(A - xGuess).CompareTo(System.Math.Abs(B - xGuess)))
+        SatisfyCount = Good.Count
+        Good.AddRange(Bad)
+        Return Good
+    End Function
+
+    ' Solves Consts(0) + Consts(1) X + ... + Consts(Order) X^Order = 0. Root receives the root
+    ' nearest xGuess that meets the sign asked for (PositiveOnly: above zero, NegativeOnly: below
+    ' zero); when none does, the real root nearest xGuess. Tolerance is the width the root is
+    ' found to, relative to its size when RelativeTolerance is set. The result says whether the
+    ' root is the only real one and whether it meets the sign.
+    Function FindRoot(ByRef Consts() As Single, ByVal Order As Integer, ByRef Root As Single, Optional ByVal xGuess As Single = 0, Optional ByVal PositiveOnly As Boolean = True, Optional ByVal NegativeOnly As Boolean = False, Optional ByVal RelativeTolerance As Boolean = True, Optional ByVal Tolerance As Single = 0.000001) As rootEnum
+        Dim SatisfyCount As Integer
+        Dim Roots As System.Collections.Generic.List(Of Double)
+
+        If Consts Is Nothing OrElse Order < 1 OrElse UBound(Consts) < Order OrElse (PositiveOnly And NegativeOnly) Then
+            Return rootEnum.RootError
+        End If
+        Roots = RankedRoots(Consts, Order, xGuess, PositiveOnly, NegativeOnly, RelativeTolerance, Tolerance, SatisfyCount)
+        If Roots.Count = 0 Then Return rootEnum.RootImaginary
+        Root = CSng(Roots(0))
+        If Roots.Count = 1 Then
+            If SatisfyCount = 1 Then Return rootEnum.RootUnique
+            Return rootEnum.RootUniqueUnsatisfactory
+        End If
+        If SatisfyCount = 0 Then Return rootEnum.RootMultipleUnsatisfactory
+        Return rootEnum.RootMultiple
+    End Function
+
+    ' After FindRoot: the next root that meets the sign asked for, skipping the Discard nearest
+    ' xGuess (the ones already found). rootNone when there is no other such root.
+    Function FindAnotherRoot(ByRef Consts() As Single, ByVal Order As Integer, ByRef Root As Single, Optional ByVal xGuess As Single = 0, Optional ByVal Discard As Integer = 1, Optional ByVal PositiveOnly As Boolean = True, Optional ByVal NegativeOnly As Boolean = False, Optional ByVal RelativeTolerance As Boolean = True, Optional ByVal Tolerance As Single = 0.000001) As rootEnum
+        Dim SatisfyCount As Integer
+        Dim Roots As System.Collections.Generic.List(Of Double)
+
+        If Consts Is Nothing OrElse Order < 1 OrElse UBound(Consts) < Order OrElse (PositiveOnly And NegativeOnly) Then
+            Return rootEnum.RootError
+        End If
+        Roots = RankedRoots(Consts, Order, xGuess, PositiveOnly, NegativeOnly, RelativeTolerance, Tolerance, SatisfyCount)
+        If Roots.Count = 0 Then Return rootEnum.RootImaginary
+        If Discard < 0 Then Discard = 0
+        If Discard >= SatisfyCount Then Return rootEnum.rootNone
+        Root = CSng(Roots(Discard))
+        If SatisfyCount = 1 Then Return rootEnum.RootUnique
+        Return rootEnum.RootMultiple
+    End Function
+
+    ''' <summary>
+    ''' Slope at X of the polynomial Consts(0) + Consts(1) X + ... + Consts(Order) X^Order.
+    ''' </summary>
+    Function GetPolyFirstDerivative(ByVal X As Single, ByRef Consts() As Single, ByVal Order As Integer) As Single
+        Dim i As Integer
+        Dim Slope As Double
+
+        For i = 1 To Order
+            Slope = Slope + i * Consts(i) * CDbl(X) ^ (i - 1)
+        Next i
+        GetPolyFirstDerivative = CSng(Slope)
+    End Function
+
+    ''' <summary>
+    ''' Least-squares polynomial of order M through the N points X(1..N), Y(1..N): Coef(0..M) are
+    ''' the constants of X^0 to X^M. The normal equations are solved by Gaussian elimination with
+    ''' partial pivoting; with fewer points than constants, or a singular system, Coef is left 0.
+    ''' </summary>
+    Sub PolyCurveFit(ByRef X() As Single, ByRef Y() As Single, ByVal N As Integer, ByVal M As Integer, ByRef Coef() As Single)
+        Dim A(M, M + 1) As Double
+        Dim SumXPow(2 * M) As Double
+        Dim i, j, k, PivotRow As Integer
+        Dim XPow, Factor, Temp As Double
+
+        If UBound(Coef) < M Then ReDim Coef(M)
+        For i = 0 To M
+            Coef(i) = 0
+        Next i
+        If M < 0 Or N < M + 1 Then Exit Sub
+
+        ' Sums of X^0 to X^2M, and of Y times X^0 to X^M in the last column.
+        For k = 1 To N
+            XPow = 1.0#
+            For i = 0 To 2 * M
+                SumXPow(i) = SumXPow(i) + XPow
+                If i <= M Then A(i, M + 1) = A(i, M + 1) + Y(k) * XPow
+                XPow = XPow * X(k)
+            Next i
+        Next k
+        For i = 0 To M
+            For j = 0 To M
+                A(i, j) = SumXPow(i + j)
+            Next j
+        Next i
+
+        For i = 0 To M
+            PivotRow = i
+            For k = i + 1 To M
+                If System.Math.Abs(A(k, i)) > System.Math.Abs(A(PivotRow, i)) Then PivotRow = k
+            Next k
+            If A(PivotRow, i) = 0 Then Exit Sub
+            If PivotRow <> i Then
+                For j = i To M + 1
+                    Temp = A(i, j)
+                    A(i, j) = A(PivotRow, j)
+                    A(PivotRow, j) = Temp
+                Next j
+            End If
+            For k = i + 1 To M
+                Factor = A(k, i) / A(i, i)
+                For j = i To M + 1
+                    A(k, j) = A(k, j) - Factor * A(i, j)
+                Next j
+            Next k
+        Next i
+
+        Dim Solution(M) As Double
+        For i = M To 0 Step -1
+            Temp = A(i, M + 1)
+            For j = i + 1 To M
+                Temp = Temp - A(i, j) * Solution(j)
+            Next j
+            Solution(i) = Temp / A(i, i)
+        Next i
+        For i = 0 To M
+            Coef(i) = CSng(Solution(i))
+        Next i
+    End Sub
+
     Function PumpTypeText(ByRef PumpType As PumpTypeEnum) As String
         Select Case PumpType
             Case PumpTypeEnum.PumpTypeCurve

@@ -415,7 +415,7 @@ Imports Northwoods.Go.Draw
             End If
 
             'Draw any hex links 
-            If RENVEVIAJunction.JctType = JctTypeEnum.HEAT_EXCHANGER And OUTPUT.IsHeatTransferModeled() Then
+            If RENVEVIAJunction.JctType = JunctionTypeEnum.HEAT_EXCH And OUTPUT.IsHeatTransferModeled() Then
                 If RENVEVIAJunction.JHeatExch.LinkThermalToHexNumber > 0 Then
                     ' The index is resolved again from the number on every paint so it follows any
                     ' change in the junction list; an index of 0 or less hides the link.

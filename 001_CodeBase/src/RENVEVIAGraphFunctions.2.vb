@@ -94,7 +94,7 @@ Partial Module RENVEVIAGraphFunctions
             ' Need to sequence pipes based on selected junctions using old GraphSubs methods that return the pipe sections associated with the current
             For Each PipeIdx In Instruction.ProfilePlotFlowPathByGroupName(GroupName).PipeIndices
                 PipeNum = PipeObj(PipeIdx).Number
-                PipeIndex = TransOutFile.GetObjIndexFromTag(ObjType:=TransObjTypeEnum.TransObjTypePipe, Tag:=PipeNum)
+                PipeIndex = TransOutFile.GetObjIndexFromTag(ObjectType:=TransObjTypeEnum.TransObjTypePipe, Tag:=PipeNum)
                 ' A pipe missing from the output file ends the call with an empty list, since
                 ' series are only built after the walk; no partial series are returned.
                 If PipeIndex = 0 Then Return ListOfProfileSeries
@@ -329,7 +329,7 @@ Partial Module RENVEVIAGraphFunctions
                     Dim ProfileData As ProfileSeriesRawData = ElementsInSeries(ValueType)
                     For Each PipeIndex In Instruction.ProfilePlotFlowPathByGroupName(GroupName).PipeIndices
                         Dim PipeNumber As Integer = PipeObj(PipeIndex).Number
-                        Dim NumberTransPipeIndex As Integer = TransOutFile.GetObjIndexFromTag(ObjType:=TransObjTypeEnum.TransObjTypePipe, Tag:=PipeNumber)
+                        Dim NumberTransPipeIndex As Integer = TransOutFile.GetObjIndexFromTag(ObjectType:=TransObjTypeEnum.TransObjTypePipe, Tag:=PipeNumber)
                         ' Here a missing pipe only stops the walk; points gathered for earlier
                         ' pipes are kept.
                         If NumberTransPipeIndex = 0 Then Exit For
@@ -537,7 +537,7 @@ Partial Module RENVEVIAGraphFunctions
                 End If
 
             Case paramValEnum.paramValMax, paramValEnum.paramValMin
-                MaxMin = If(ValueType = paramValEnum.paramValMax, GlobalDeclarations.MaxMinEnum.Maximum, GlobalDeclarations.MaxMinEnum.Minimum)
+                MaxMin = If(ValueType = paramValEnum.paramValMax, GlobalDeclarations.MaxMinEnum.MaxFlag, GlobalDeclarations.MaxMinEnum.MinFlag)
 
         End Select
 

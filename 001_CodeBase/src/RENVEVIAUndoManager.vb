@@ -35,9 +35,9 @@ Imports Northwoods.Go
                 Select Case True
                     Case TypeOf obj Is AFTDiagramAnnotation
                     Case TypeOf obj Is RENVEVIADiagramJunction
-                        CType(obj, RENVEVIADiagramJunction).RENVEVIAJunction.SetConnectedPipes(True, False)
+                        CType(obj, RENVEVIADiagramJunction).RENVEVIAJunction.SetConnectedPipes(True)
                     Case TypeOf obj Is AFTDiagramPipe
-                        CType(obj, AFTDiagramPipe).AFTPipe.SetConnectedJcts(True, False)
+                        CType(obj, AFTDiagramPipe).AFTPipe.SetConnectedJcts(True)
                 End Select
             Next
         End If

@@ -8,6 +8,33 @@ Partial Friend Class ReliefValveForm
     Implements JUNCTION.iSpecWinCurveData
     Implements JUNCTION.iSpecWinOptimization
 
+    ' ParameterData.PreferredUnits entries of the flow and pressure parameters of the curve
+    ' grid: head, pressure loss and backpressure (absolute pressure).
+    Private Enum FlowParameterEnum
+        PARAM_VELOCITY = VELOCITY_UNITS
+        PARAM_VOLFLOW = VOLFLOWRATE_UNITS
+        PARAM_MASSFLOW = MASSFLOWRATE_UNITS
+    End Enum
+
+    Private Enum PressureParameterEnum
+        PARAM_HGL = LENGTH_UNITS
+        PARAM_BACKPRESSURE = PRESSURE_UNITS
+        PARAM_PRESSURE = PRESSURE_DIFF_UNITS
+    End Enum
+
+    ' Entries of JReliefValve.TransientData.
+    Private Enum TransientCurveTypeEnum
+        Opening = 0
+        Closing = 1
+    End Enum
+
+    ' Settings of ListSelect for the constraint select buttons.
+    Private Enum SelectionObjectEnum
+        All = -1
+        NoneSelection = 0
+        Invert = 1
+    End Enum
+
     'Variables used if user jumps to a new junction
 
     ''' <summary>

@@ -250,7 +250,7 @@ Partial Friend Class ReliefValveForm
 		JumpToJctIndex = 0
 		JumpToPipeIndex = 0
 		
-		If Not AFTListBoxesInitialized Then
+		If Not RENVEVIAListBoxesInitialized Then
 			ForeColor = System.Drawing.SystemColors.WindowText
 		End If
 		

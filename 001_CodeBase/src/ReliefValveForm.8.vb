@@ -224,7 +224,7 @@ Partial Friend Class ReliefValveForm
                 If CvVsTimeWindow.DialogResult = System.Windows.Forms.DialogResult.OK Then
 
                     If GRD_TransientData_OpeningTransient.Visible Then
-                        With FormJctObj.JReliefValve.TransientData(CRV.TransientCurveTypeEnum.Opening)
+                        With FormJctObj.JReliefValve.TransientData(TransientCurveTypeEnum.Opening)
                             ' CopyMeFrom replaces the stored curve with the computed one. The grid
                             ' is then rewritten from the stored curve rather than kept from the
                             ' old grid text.
@@ -246,7 +246,7 @@ Partial Friend Class ReliefValveForm
                             Next Ix
                         End With 'transient curve data class
                     Else
-                        With FormJctObj.JReliefValve.TransientData(CRV.TransientCurveTypeEnum.Closing)
+                        With FormJctObj.JReliefValve.TransientData(TransientCurveTypeEnum.Closing)
                             .CopyMeFrom(CvVsTimeWindow.LocalCvVsTime)
 
                             'reload headers, read transient data and load in grid
@@ -429,10 +429,10 @@ Partial Friend Class ReliefValveForm
         BTN_EditTransGrid_OpeningTransient_Click(BTN_EditTransGrid_OpeningTransient, New System.EventArgs)
     End Sub
     Private Sub BTN_ShowGraph_ClosingTransient_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BTN_ShowGraph_ClosingTransient.Click
-        UpdateTransGraph(CRV.TransientCurveTypeEnum.Closing)
+        UpdateTransGraph(TransientCurveTypeEnum.Closing)
     End Sub
     Private Sub BTN_ShowGraph_OpeningTransient_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BTN_ShowGraph_OpeningTransient.Click
-        UpdateTransGraph(CRV.TransientCurveTypeEnum.Opening)
+        UpdateTransGraph(TransientCurveTypeEnum.Opening)
     End Sub
     Private Sub BTN_SelectConstraint_All_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BTN_SelectConstraint_All.Click
         CommonControls.ListSelect(SelectionObjectEnum.All, LST_Constraints, True)

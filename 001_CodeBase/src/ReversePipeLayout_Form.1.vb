@@ -477,7 +477,7 @@ Friend Class TempGroup
         FORMWorkspace.DiagramWS.Invalidate()
     End Sub
 
-    Public Overrides Sub Paint(g As Graphics, view As Northwoods.Go.GoView)
+    Public Overrides Sub Paint(g As System.Drawing.Graphics, view As Northwoods.Go.GoView)
         If MyBase.Document Is Nothing Then
         Else
             ' Keeps the label at 8 points on screen whatever the zoom. For example, at DocScale

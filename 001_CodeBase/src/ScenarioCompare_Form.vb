@@ -185,7 +185,7 @@ Public Class ScenarioCompare_Form
     ' ModelSavedFlag is captured here and restored below. Whatever the scenario refresh does to it
     ' is undone, so opening this dialog does not change the model's saved state.
     Dim ModelSaveFlag As ModelSaveFlagEnum = ModelSavedFlag
-    ScenarioMgr.UpdateCurrentScenario(False, True)
+    ScenarioMgr.UpdateCurrentScenario(False)
     ScenarioMgr.ClearScenarioPipeJctTotalDoneFlags()
     ScenarioMgr.ClearScenarioUDTsDoneFlags()
 

@@ -21,6 +21,43 @@ Friend Class ScenarioMgrControl
     Private LoadFlag As Boolean
 	Private mvarNeedToReloadScenario As Boolean
 
+    ''' <summary>
+    ''' Full path of the scenario selected in the tree.
+    ''' </summary>
+    Public Property CurrentScenarioPath() As String
+        Get
+            CurrentScenarioPath = mvarCurrentScenarioPath
+        End Get
+        Set(ByVal Value As String)
+            mvarCurrentScenarioPath = Value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' Full path of the scenario loaded in the workspace.
+    ''' </summary>
+    Public Property WorkspaceScenarioPath() As String
+        Get
+            WorkspaceScenarioPath = mvarWorkspaceScenarioPath
+        End Get
+        Set(ByVal Value As String)
+            mvarWorkspaceScenarioPath = Value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' Set when the workspace scenario must be loaded again (its data changed under it).
+    ''' </summary>
+    Public Property NeedToReloadScenario() As Boolean
+        Get
+            NeedToReloadScenario = mvarNeedToReloadScenario
+        End Get
+        Set(ByVal Value As Boolean)
+            mvarNeedToReloadScenario = Value
+        End Set
+    End Property
+
+
     Public Function FindScenarioNode(ByVal path As String, ByVal selectIt As Boolean) As TreeNode
         Dim nd As TreeNode = Nothing
         Try

@@ -73,6 +73,13 @@ Partial Class ScenarioMgrForm
         Me.mInsertScenarioAboveSelected = New System.Windows.Forms.ToolStripMenuItem()
         Me.mPromote = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator3 = New System.Windows.Forms.ToolStripSeparator()
+        Me.mCopyPath = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mCopyPathFile = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator4 = New System.Windows.Forms.ToolStripSeparator()
+        Me.mSaveTreeToFile = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mSaveTreeNameToFile = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mSaveTreeFullPathToFile = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator5 = New System.Windows.Forms.ToolStripSeparator()
         Me.mSaveScenarioToFileWithoutChildren = New System.Windows.Forms.ToolStripMenuItem()
         Me.mSaveScenarioToFileWithChildren = New System.Windows.Forms.ToolStripMenuItem()
         Me.TVW_Scenarios = New System.Windows.Forms.TreeView()
@@ -326,7 +333,7 @@ Partial Class ScenarioMgrForm
         '
         'cmOtherActions
         '
-        Me.cmOtherActions.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mCreateChild, Me.mCreateChildNoOutput, Me.mRename, Me.ToolStripSeparator1, Me.mDelete, Me.mDeleteAllChildren, Me.ToolStripSeparator2, Me.mCloneWithoutChildren, Me.mCloneWithChildren, Me.mInsertScenarioAboveSelected, Me.mPromote, Me.ToolStripSeparator3, Me.mSaveScenarioToFileWithoutChildren, Me.mSaveScenarioToFileWithChildren})
+        Me.cmOtherActions.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mCreateChild, Me.mCreateChildNoOutput, Me.mRename, Me.ToolStripSeparator1, Me.mDelete, Me.mDeleteAllChildren, Me.ToolStripSeparator2, Me.mCloneWithoutChildren, Me.mCloneWithChildren, Me.mInsertScenarioAboveSelected, Me.mPromote, Me.ToolStripSeparator3, Me.mCopyPath, Me.mCopyPathFile, Me.ToolStripSeparator4, Me.mSaveTreeToFile, Me.ToolStripSeparator5, Me.mSaveScenarioToFileWithoutChildren, Me.mSaveScenarioToFileWithChildren})
         Me.cmOtherActions.Name = "ContextMenuStrip1"
         Me.cmOtherActions.Size = New System.Drawing.Size(285, 264)
         '
@@ -405,6 +412,48 @@ Partial Class ScenarioMgrForm
         '
         Me.ToolStripSeparator3.Name = "ToolStripSeparator3"
         Me.ToolStripSeparator3.Size = New System.Drawing.Size(281, 6)
+        '
+        'mCopyPath
+        '
+        Me.mCopyPath.Image = My.Resources.Resources.aft16_Copy
+        Me.mCopyPath.Name = "mCopyPath"
+        Me.mCopyPath.Size = New System.Drawing.Size(284, 22)
+        Me.mCopyPath.Text = "Copy Scenario Path Name"
+        '
+        'mCopyPathFile
+        '
+        Me.mCopyPathFile.Name = "mCopyPathFile"
+        Me.mCopyPathFile.Size = New System.Drawing.Size(284, 22)
+        Me.mCopyPathFile.Text = "Copy Scenario Path Name With File Name"
+        '
+        'ToolStripSeparator4
+        '
+        Me.ToolStripSeparator4.Name = "ToolStripSeparator4"
+        Me.ToolStripSeparator4.Size = New System.Drawing.Size(281, 6)
+        '
+        'mSaveTreeToFile
+        '
+        Me.mSaveTreeToFile.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mSaveTreeNameToFile, Me.mSaveTreeFullPathToFile})
+        Me.mSaveTreeToFile.Name = "mSaveTreeToFile"
+        Me.mSaveTreeToFile.Size = New System.Drawing.Size(284, 22)
+        Me.mSaveTreeToFile.Text = "Save Scenario Names To File"
+        '
+        'mSaveTreeNameToFile
+        '
+        Me.mSaveTreeNameToFile.Name = "mSaveTreeNameToFile"
+        Me.mSaveTreeNameToFile.Size = New System.Drawing.Size(196, 22)
+        Me.mSaveTreeNameToFile.Text = "Scenario Names Only..."
+        '
+        'mSaveTreeFullPathToFile
+        '
+        Me.mSaveTreeFullPathToFile.Name = "mSaveTreeFullPathToFile"
+        Me.mSaveTreeFullPathToFile.Size = New System.Drawing.Size(196, 22)
+        Me.mSaveTreeFullPathToFile.Text = "Full Scenario Paths..."
+        '
+        'ToolStripSeparator5
+        '
+        Me.ToolStripSeparator5.Name = "ToolStripSeparator5"
+        Me.ToolStripSeparator5.Size = New System.Drawing.Size(281, 6)
         '
         'mSaveScenarioToFileWithoutChildren
         '
@@ -486,5 +535,12 @@ Partial Class ScenarioMgrForm
     Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mCopyPath As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mCopyPathFile As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mSaveTreeToFile As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mSaveTreeNameToFile As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mSaveTreeFullPathToFile As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents mCreateChildNoOutput As System.Windows.Forms.ToolStripMenuItem
 End Class

@@ -1069,4 +1069,52 @@ Friend Class ScenarioMgrForm
         End With
     End Sub
 
+    Private Sub FrmClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+
+        Try
+            ' Failures while disposing are ignored so they cannot stop the form closing.
+            Call CommonControls.DisposeControls(Me)
+        Catch ex As Exception
+            'do nothing
+        End Try
+
+    End Sub
+
+    Private Sub mCopyPath_Click(sender As Object, e As EventArgs) _
+        Handles mCopyPath.Click
+
+        With My.Computer.Clipboard
+            .Clear()
+            .SetText(Me.TVW_Scenarios.SelectedNode.FullPath)
+        End With
+
+    End Sub
+
+    Private Sub mCopyPathFile_Click(sender As Object, e As EventArgs) _
+        Handles mCopyPathFile.Click
+
+        With My.Computer.Clipboard
+            .Clear()
+            .SetText(GlobalDeclarations.ProjectName & " :: " & Me.TVW_Scenarios.SelectedNode.FullPath)
+        End With
+
+    End Sub
+
+    Private Sub mSaveTreeFullPathToFile_Click(sender As Object, e As EventArgs) _
+        Handles mSaveTreeFullPathToFile.Click
+
+        ' The tree written is the main window's scenario tree control, not this dialog's.
+        Call CommonControls.SaveTreeToFile(FORMMDI.ScenarioMgrControl1.TVW_Scenarios, 0,
+                                                True, "Save Scenario Tree As")
+
+    End Sub
+
+    Private Sub mSaveTreeNameToFile_Click(sender As Object, e As EventArgs) _
+        Handles mSaveTreeNameToFile.Click
+
+        Call CommonControls.SaveTreeToFile(FORMMDI.ScenarioMgrControl1.TVW_Scenarios, 3,
+                                                False, "Save Scenario Tree As")
+
+    End Sub
+
 End Class

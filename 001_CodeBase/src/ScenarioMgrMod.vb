@@ -29,6 +29,14 @@ Module ScenarioMgrMod
     End Enum
 
     ''' <summary>
+    ''' Fixed entries of COMPDATA.DatabaseObj: entry 1 holds the section headers of the model file
+    ''' (visual report control among them).
+    ''' </summary>
+    Public Enum E_DATABASE
+        eVisualReportControl = 1
+    End Enum
+
+    ''' <summary>
     ''' SystemData.VariableProperties: properties vary in pipes and at junctions.
     ''' </summary>
     Public Enum VariableFluidFlags

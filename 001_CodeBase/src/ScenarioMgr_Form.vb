@@ -6,17 +6,6 @@ Friend Class ScenarioMgr_Form
     Private mvarWorkspaceScenarioPath As String
     Private mvarNeedToReloadScenario As Boolean
 
-    Private Sub FrmClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-
-        Try
-            ' Failures while disposing are ignored so they cannot stop the form closing.
-            Call CommonControls.DisposeControls(Me)
-        Catch ex As Exception
-            'do nothing
-        End Try
-
-    End Sub
-
     ''' <summary>
     ''' Saves the notes box into the selected scenario. It runs when the box loses focus and when
     ''' notes are cleared.
@@ -1202,43 +1191,6 @@ Friend Class ScenarioMgr_Form
                 Me.mSaveScenarioToFileWithChildren.Enabled = True
             End If
         End With
-
-    End Sub
-
-    Private Sub mCopyPath_Click(sender As Object, e As EventArgs) _
-        Handles mCopyPath.Click
-
-        With My.Computer.Clipboard
-            .Clear()
-            .SetText(Me.TVW_Scenarios.SelectedNode.FullPath)
-        End With
-
-    End Sub
-
-    Private Sub mCopyPathFile_Click(sender As Object, e As EventArgs) _
-        Handles mCopyPathFile.Click
-
-        With My.Computer.Clipboard
-            .Clear()
-            .SetText(GlobalDeclarations.ProjectName & " :: " & Me.TVW_Scenarios.SelectedNode.FullPath)
-        End With
-
-    End Sub
-
-    Private Sub mSaveTreeFullPathToFile_Click(sender As Object, e As EventArgs) _
-        Handles mSaveTreeFullPathToFile.Click
-
-        ' The tree written is the main window's scenario tree control, not this dialog's.
-        Call CommonControls.SaveTreeToFile(FORMMDI.ScenarioMgrControl1.TVW_Scenarios, 0,
-                                                True, "Save Scenario Tree As")
-
-    End Sub
-
-    Private Sub mSaveTreeNameToFile_Click(sender As Object, e As EventArgs) _
-        Handles mSaveTreeNameToFile.Click
-
-        Call CommonControls.SaveTreeToFile(FORMMDI.ScenarioMgrControl1.TVW_Scenarios, 3,
-                                                False, "Save Scenario Tree As")
 
     End Sub
 

@@ -237,7 +237,7 @@ Friend Class SelectScenario_Form
                 RowIndex = 1
                 ' Linear search for the row holding this scenario. RowIndex -1 means not found,
                 ' and that stored selection is dropped without notice.
-                Do Until GRD_SelectScenarios.RowData(RowIndex) = .SelectedScenario(iSelectedScenario)
+                Do Until GRD_SelectScenarios.RowData(RowIndex) = .SelectedScenarios(iSelectedScenario)
                     RowIndex += 1
                     If RowIndex > GRD_SelectScenarios.Rows - 1 Then
                         RowIndex = -1

@@ -347,7 +347,7 @@ Partial Friend Class SeparatorJctForm
                     ReDim Preserve PureFluidNamesLocal(NumPureFluidsLocal)
                     ReDim Preserve PureFluidIRLocal(NumPureFluidsLocal)
                     PureFluidNamesLocal(NumPureFluidsLocal) = MultiFluid.FluidName
-                    PureFluidIRLocal(NumPureFluidsLocal) = MultiFluid.CPFluid_IR
+                    PureFluidIRLocal(NumPureFluidsLocal) = MultiFluid.CPFluidIR
                 End If
             Else
                 'fitting in the pipe is a mixture of pure fluids
@@ -368,7 +368,7 @@ Partial Friend Class SeparatorJctForm
                             ReDim Preserve PureFluidNamesLocal(NumPureFluidsLocal)
                             ReDim Preserve PureFluidIRLocal(NumPureFluidsLocal)
                             PureFluidNamesLocal(NumPureFluidsLocal) = MultiFluid.CPMixture(ii).Fluidname
-                            PureFluidIRLocal(NumPureFluidsLocal) = MultiFluid.CPMixture(ii).Fluid_IR
+                            PureFluidIRLocal(NumPureFluidsLocal) = MultiFluid.CPMixture(ii).FluidIR
                         End If
                     End If
                 Next

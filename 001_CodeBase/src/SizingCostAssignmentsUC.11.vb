@@ -6,6 +6,12 @@ Partial Public Class SizingCostAssignmentsUC
     Inherits System.Windows.Forms.UserControl
 
 #Region "enums, Constants and Module-Wide Variables"
+    ''' <summary>
+    ''' First grid row below the two fixed header rows.
+    ''' </summary>
+    Private Const GRDRowPipe As Integer = 2
+    Private Const numheaderrows As Integer = 2
+
     Private Enum groupNameListUseType
         Rename = 0
         Delete = 1

@@ -16,8 +16,8 @@ Partial Class SizingMethodUC
     Public WithEvents FRM_Print As System.Windows.Forms.GroupBox
     Friend WithEvents CHK_TextDebug As System.Windows.Forms.CheckBox
     Friend WithEvents CHK_IPRINT As System.Windows.Forms.CheckBox
-    Public WithEvents CMB_DebugSeparator As CodeBase.AFTComboBox
-    Public WithEvents CMB_IPRINT As CodeBase.AFTComboBox
+    Friend WithEvents CMB_DebugSeparator As CodeBase.AFTComboBox
+    Friend WithEvents CMB_IPRINT As CodeBase.AFTComboBox
     Public WithEvents FRM_Constraints As System.Windows.Forms.GroupBox
     Public WithEvents TXT_ActiveConstraintTol As System.Windows.Forms.TextBox
     Public WithEvents LBL_ActiveConstraintTol As System.Windows.Forms.Label
@@ -41,7 +41,7 @@ Partial Class SizingMethodUC
     Public WithEvents LBL_MaxIterations As System.Windows.Forms.Label
     Public WithEvents FRM_Discrete As System.Windows.Forms.GroupBox
     Public WithEvents FRM_Penalty As System.Windows.Forms.GroupBox
-    Public WithEvents CMB_DiscretesAroundPenalty As CodeBase.AFTComboBox
+    Friend WithEvents CMB_DiscretesAroundPenalty As CodeBase.AFTComboBox
     Public WithEvents LBL_DiscretesAroundPenalty As System.Windows.Forms.Label
     Public WithEvents TXT_PenaltyParameterMultiplier As System.Windows.Forms.TextBox
     Public WithEvents LBL_PenaltyParameterMultiplier As System.Windows.Forms.Label

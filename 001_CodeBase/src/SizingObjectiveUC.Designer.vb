@@ -660,19 +660,19 @@ Partial Class SizingObjectiveUC
     Public WithEvents FRM_EnergyCost As System.Windows.Forms.GroupBox
     Public WithEvents OPT_EnergyCostSource_ThisInformation As System.Windows.Forms.RadioButton
     Public WithEvents OPT_EnergyCostSource_CostDatabases As System.Windows.Forms.RadioButton
-    Public WithEvents CMB_EnergyMonetaryUnit As AFTComboBox
-    Public WithEvents CMB_EnergyCostPerUnits As AFTComboBox
+    Friend WithEvents CMB_EnergyMonetaryUnit As AFTComboBox
+    Friend WithEvents CMB_EnergyCostPerUnits As AFTComboBox
     Public WithEvents TXT_EnergyCost As System.Windows.Forms.TextBox
     Public WithEvents LBL_EnergyExplanation As System.Windows.Forms.Label
     Public WithEvents LBL_EnergyPer As System.Windows.Forms.Label
     Public WithEvents LBL_EnergyCost As System.Windows.Forms.Label
     Public WithEvents FRM_SystemLife As System.Windows.Forms.GroupBox
-    Public WithEvents CMB_MaxInitialCostUnits As AFTComboBox
+    Friend WithEvents CMB_MaxInitialCostUnits As AFTComboBox
     Public WithEvents TXT_MaxInitialCost As System.Windows.Forms.TextBox
-    Public WithEvents CMB_RatePerPeriod As AFTComboBox
+    Friend WithEvents CMB_RatePerPeriod As AFTComboBox
     Public WithEvents TXT_InflationRate As System.Windows.Forms.TextBox
     Public WithEvents TXT_InterestRate As System.Windows.Forms.TextBox
-    Public WithEvents CMB_SystemLifeUnits As AFTComboBox
+    Friend WithEvents CMB_SystemLifeUnits As AFTComboBox
     Public WithEvents TXT_Life As System.Windows.Forms.TextBox
     Public WithEvents LBL_Percent_Inflation As System.Windows.Forms.Label
     Public WithEvents LBL_Percent_Interest As System.Windows.Forms.Label
@@ -683,7 +683,7 @@ Partial Class SizingObjectiveUC
     Public WithEvents LBL_Life As System.Windows.Forms.Label
     Public WithEvents FRM_Objective As System.Windows.Forms.GroupBox
     Public WithEvents OPT_Obj_Monetary As System.Windows.Forms.RadioButton
-    Public WithEvents CMB_MinOrMax As AFTComboBox
+    Friend WithEvents CMB_MinOrMax As AFTComboBox
     Public WithEvents OPT_Obj_PipeAndFluidWeight As System.Windows.Forms.RadioButton
     Public WithEvents OPT_Obj_PipeWeight As System.Windows.Forms.RadioButton
     Public WithEvents OPT_Obj_SurfaceArea As System.Windows.Forms.RadioButton

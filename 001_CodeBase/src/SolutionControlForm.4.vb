@@ -386,10 +386,10 @@ Partial Friend Class SolutionControlForm
             Case 6
                 ' EnableOptions disables the whole group, so the selected option must be
                 ' re-enabled after it.
-                CommonControls.EnableOptions(OPT_SolutionMethod_LumpedAdiabatic, False)
+                EnableOptions(OPT_SolutionMethod_LumpedAdiabatic, False)
                 OPT_SolutionMethod_LumpedAdiabatic.Enabled = True
             Case 7
-                CommonControls.EnableOptions(OPT_SolutionMethod_LumpedIsothermal, False)
+                EnableOptions(OPT_SolutionMethod_LumpedIsothermal, False)
                 OPT_SolutionMethod_LumpedIsothermal.Enabled = True
                 LBL_IsothermalTemperature.Enabled = False
                 CommonControls.EnableTextBox(TXT_IsothermalTemperature, False, False, False)

@@ -23,6 +23,36 @@ Partial Friend Class SolutionControlForm
         grdAdvMinPressure
     End Enum
 
+    ''' <summary>
+    ''' This only affects the stored user defaults, after the user confirms.
+    ''' </summary>
+    Private Sub BTN_AdvSetAsDefault_Click(ByVal sender As Object, ByVal e As EventArgs) Handles BTN_AdvSetAsDefault.Click
+        Try
+            'Give the user a chance to back out of accidental defaults setting
+            Const DefaultsWarning = "Setting current window advanced parameter settings as the default will erase all " &
+                  "previous user default settings. Are you sure you want to change the user defaults?"
+            ' Button2 (No) is the default button, so pressing Enter on the warning does not
+            ' overwrite the defaults.
+            Dim Response As DialogResult = ShowMessage(DefaultsWarning, MessageBoxButtons.YesNo,
+                                                MessageBoxIcon.Warning, Me, , MessageBoxDefaultButton.Button2)
+            If Response = DialogResult.No Then Exit Sub
+            Cursor.Current = Cursors.WaitCursor
+
+            'Save solver data
+            Dim SolverParams As ComponentData.SolutionInfo = SolutionData
+            ' TransferSolutionData copies the window's values into SolutionData, so it has to run
+            ' before the INI write and after SolutionData is held aside. SolutionData is then
+            ' assigned back from the held value. Keep these three steps in this order.
+            TransferSolutionData()
+            Write_INI_AdvancedSolutionParameters()
+            SolutionData = SolverParams
+
+            Cursor.Current = Cursors.Default
+        Catch ex As Exception
+            ShowMessage(ex, Me)
+        End Try
+    End Sub
+
     Private Sub FillAdvancedGrid()
 
         '---------------------------------------------------------------------------------------

@@ -420,4 +420,147 @@ Partial Module SolveMod
         Return CSng(Rho * Gravity / GC / 144)
     End Function
 
+    ''' <summary>Like GetPipeOutputVars for the one pipe ObjIndex: only Values(ObjIndex) is set.</summary>
+    Public Sub GetPipeOutputVarsSpecial(ByRef Values() As Double, ByRef ParamID As Integer, ByRef Units As String, ByVal ObjIndex As Integer)
+        Dim Kind As ValueKindEnum
+        Dim V As Double
+        If ObjIndex < 1 Or ObjIndex > MaxPipeIndex Then Exit Sub
+        If Values Is Nothing OrElse Values.GetUpperBound(0) < ObjIndex Then ReDim Preserve Values(ObjIndex)
+        If PipeObj(ObjIndex) Is Nothing Or ObjIndex > PipeResults.GetUpperBound(0) Then
+            Values(ObjIndex) = 0
+            Exit Sub
+        End If
+        V = PipeValue(ObjIndex, ParamID, Kind)
+        Dim PAmb As Single = -1
+        If Kind = ValueKindEnum.kPressure Then PAmb = GetPAmbientAt(PressureAmbientLocationEnum.UseElevation, 0, 0, PipeObj(ObjIndex).PipeElevationFeet(1), 0)
+        Values(ObjIndex) = ConvertFromSolver(V, Kind, Units, PAmb)
+    End Sub
+
+    ''' <summary>Like GetJctOutputVars for the one junction ObjIndex: only Values(ObjIndex) is set.</summary>
+    Public Sub GetJctOutputVarsSpecial(ByRef Values() As Double, ByRef ParamID As Integer, ByRef Units As String, ByVal ObjIndex As Integer)
+        Dim Kind As ValueKindEnum
+        Dim V As Double
+        If ObjIndex < 1 Or ObjIndex > MaxJctIndex Then Exit Sub
+        If Values Is Nothing OrElse Values.GetUpperBound(0) < ObjIndex Then ReDim Preserve Values(ObjIndex)
+        If JctObj(ObjIndex) Is Nothing Or ObjIndex > JctResults.GetUpperBound(0) Then
+            Values(ObjIndex) = 0
+            Exit Sub
+        End If
+        V = JctValue(ObjIndex, ParamID, Kind)
+        Dim PAmb As Single = -1
+        If Kind = ValueKindEnum.kPressure Then PAmb = GetPAmbientAt(PressureAmbientLocationEnum.UseElevation, 0, 0, JctObj(ObjIndex).JctElevation(1), 0)
+        Values(ObjIndex) = ConvertFromSolver(V, Kind, Units, PAmb)
+    End Sub
+
+    ''' <summary>
+    ''' Static density (lbm/ft3) at Station of a pipe (1 inlet, 2 outlet) from the last solution.
+    ''' A static pressure in psia above -1E+20 gives the density at that pressure and the
+    ''' station's static temperature instead (ideal gas).
+    ''' </summary>
+    Public Function DensityStaticInPipe(ByVal PipeIndex As Integer, ByVal Station As Integer, Optional ByVal StaticPressure As Double = -1.0E+20) As Double
+        If PipeIndex < 1 Or PipeIndex > PipeResults.GetUpperBound(0) Then Return 0
+        With PipeResults(PipeIndex)
+            If StaticPressure > -1.0E+20 And FluidRg > 0 Then
+                Return StaticPressure * 144.0 / (FluidRg * If(Station = 1, .TStatic1, .TStatic2))
+            End If
+            Return If(Station = 1, .Rho1, .Rho2)
+        End With
+    End Function
+
+    ''' <summary>
+    ''' Rise across the pump or compressor junction JctIndex at mass flow Mdot (lbm/sec) from its
+    ''' curve: psid with PressureRise True, else feet of head. Speed is in percent of the curve's
+    ''' speed (-1: the junction's own speed, 100% when it has none); with ApplySpeed the affinity
+    ''' laws scale the curve (flow by the speed ratio, head by its square). The fluid density is
+    ''' that at the inlet from the last solution when UseInletDensity is set and a solution exists,
+    ''' otherwise the ideal-gas density at 14.696 psia and 527.67 deg. R. ConfigIndex picks the
+    ''' curve configuration (-1: the one in use).
+    ''' </summary>
+    Public Function CompressorDP(ByVal JctIndex As Integer, ByVal Mdot As Double, Optional ByVal PressureRise As Boolean = True, Optional ByVal Speed As Single = -1, Optional ByVal ApplySpeed As Boolean = True, Optional ByVal UseInletDensity As Boolean = True, Optional ByVal ConfigIndex As Integer = -1) As Single
+        Dim Pump As CJctPump
+        Dim Rho As Double = 0
+        Dim Ratio As Double = 1
+        Dim Flow As Double
+        Dim Head As Double
+
+        If JctIndex < 1 Or JctIndex > MaxJctIndex OrElse JctObj(JctIndex) Is Nothing Then Return 0
+        Pump = JctObj(JctIndex).JPump
+        If Pump Is Nothing Then Return 0
+        If ConfigIndex < 1 Then ConfigIndex = Pump.CurrentConfig
+
+        If UseInletDensity Then Rho = DensityStaticInPipe(JctObj(JctIndex).PipeIndex(1), 2)
+        If Rho <= 0 Then
+            If FluidRg <= 0 Then SetupFluidModel()
+            Rho = 14.696 * 144.0 / (FluidRg * 527.67)
+        End If
+
+        If ApplySpeed Then
+            If Speed < 0 Then Speed = Pump.Speed
+            If Speed > 0 Then Ratio = Speed / 100.0
+        End If
+
+        'flow in the curve's units, at the curve's speed
+        If Pump.FlowType = 1 Then
+            Flow = Mdot * Convert_from_lbm_s(Pump.FlowUnits)
+        Else
+            Flow = Mdot / Rho * Convert_From_CFS(Pump.FlowUnits)
+        End If
+        Head = Pump.CalcHeadRise(ConfigIndex, Flow / Ratio, CSng(Rho), 1.0F) * Ratio * Ratio
+
+        If PressureRise Then Return CSng(Head * Rho / 144.0)
+        Return CSng(Head)
+    End Function
+
+    ''' <summary>
+    ''' Text of the text-only pipe parameter ParamID (name, size, connecting junctions, status)
+    ''' into Values(PipeIndex), for every pipe when PipeIndex is 0. Image is the visual report
+    ''' image or graph line asking (the steady solution's text is the same for all) and TimeStep
+    ''' the transient step (-1 for the steady solution).
+    ''' </summary>
+    Public Sub GetPipeInputVars(ByRef Values() As String, ByVal ParamID As Integer, Optional ByVal PipeIndex As Integer = 0, Optional ByVal Image As Integer = 0, Optional ByVal TimeStep As Integer = -1)
+        If Values Is Nothing OrElse Values.GetUpperBound(0) < MaxPipeIndex Then ReDim Preserve Values(MaxPipeIndex)
+        For p As Integer = If(PipeIndex > 0, PipeIndex, 1) To If(PipeIndex > 0, PipeIndex, MaxPipeIndex)
+            If PipeObj(p) Is Nothing Then Continue For
+            With PipeObj(p)
+                Select Case ParamID
+                    Case PipeOutputParameters.OUT_PIPE_NAME
+                        Values(p) = .Name
+                    Case PipeOutputParameters.OUT_PIPE_SIZE
+                        Values(p) = Trim(.Size & " " & .MaterialType)
+                    Case PipeOutputParameters.OUT_PIPE_JCT
+                        Values(p) = ToSTR(.UpstreamJctLabel) & " - " & ToSTR(.DownstreamJctLabel)
+                    Case PipeOutputParameters.OUT_PIPE_STATUS
+                        Values(p) = If(p <= PipeResults.GetUpperBound(0) AndAlso PipeResults(p).Closed, "Closed", "Open")
+                    Case Else
+                        Values(p) = .NumberAndName(True)
+                End Select
+            End With
+        Next p
+    End Sub
+
+    ''' <summary>
+    ''' Sizing results of the pipes ObjIndex(1..NumObjs) into Values(1..) for the sizing output
+    ''' parameter ParamID. This version's solver runs no automatic sizing (the optimiser's
+    ''' native library is not available here), so there are no sizing results and each value is 0.
+    ''' </summary>
+    Public Sub GetPipeOptOutputVars(ByVal NumObjs As Integer, ByRef ObjIndex() As Integer, ByRef Values() As Double, ByVal ParamID As Integer)
+        If Values Is Nothing OrElse Values.GetUpperBound(0) < NumObjs Then ReDim Preserve Values(NumObjs)
+        For i As Integer = 1 To NumObjs
+            Values(i) = 0
+        Next i
+    End Sub
+
+    ''' <summary>
+    ''' Values of one fluid of the mixture in every pipe (ObjType pipe info) or junction (junction
+    ''' info) into Values(object index): the solver works with one fluid, so its mass fraction is 1
+    ''' for the first fluid and 0 for the others. TimeStep is the transient step.
+    ''' </summary>
+    Public Sub GetFluidPipeJctOutputVars(ByVal ObjType As Integer, ByVal ParamID As Integer, ByVal FluidIndex As Integer, ByVal TimeStep As Integer, ByRef Values() As Double)
+        Dim Count As Integer = If(ObjType = TransObjTypeEnum.TransObjTypeFluidJctInfo, MaxJctIndex, MaxPipeIndex)
+        If Values Is Nothing OrElse Values.GetUpperBound(0) < Count Then ReDim Preserve Values(Count)
+        For i As Integer = 1 To Count
+            Values(i) = If(FluidIndex = 1, 1.0, 0.0)
+        Next i
+    End Sub
+
 End Module

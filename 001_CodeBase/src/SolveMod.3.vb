@@ -295,4 +295,66 @@ Partial Module SolveMod
         objStr.Add(S)
     End Sub
 
+    ''' <summary>
+    ''' Checks that the material of every pipe is one of the pipe materials loaded from the
+    ''' databases (PipeMaterialList). When some are missing the user is told which and asked
+    ''' whether to go on: -1 means the user cancelled, 0 that loading goes on.
+    ''' </summary>
+    Public Function CheckForUserPipeMaterials() As Integer
+        Dim Known As New HashSet(Of String)(StringComparer.OrdinalIgnoreCase)
+        Dim Missing As New List(Of String)
+
+        If PipeMaterialList IsNot Nothing Then
+            For Each Mat As CPipeMaterial In PipeMaterialList
+                If Mat IsNot Nothing Then Known.Add(Trim(Mat.Name))
+            Next
+        End If
+        For p As Integer = 1 To MaxPipeIndex
+            If PipeObj(p) Is Nothing OrElse EmptyString(PipeObj(p).Material) Then Continue For
+            If Not Known.Contains(Trim(PipeObj(p).Material)) AndAlso Not Missing.Contains(Trim(PipeObj(p).Material)) Then Missing.Add(Trim(PipeObj(p).Material))
+        Next p
+        If Missing.Count = 0 Or BatchMode Then Return 0
+
+        If MsgBox("These pipe materials used in the model are not in the connected databases:" & vbCrLf & vbCrLf &
+                  String.Join(vbCrLf, Missing) & vbCrLf & vbCrLf & "The pipes keep their data. Continue loading?",
+                  MsgBoxStyle.Exclamation Or MsgBoxStyle.OkCancel, AFTAppName) = MsgBoxResult.Cancel Then Return -1
+        Return 0
+    End Function
+
+    ''' <summary>
+    ''' The sizing output's link column of a pipe: the pipe it is linked to (by number), as a
+    ''' dependent design case or in the discrete sizing; "N/A" text when it has none.
+    ''' </summary>
+    Public Function GetPipeLinkText(ByVal LinkLevel As optlevelEnum, ByVal LinkedPipeNumber As Integer) As String
+        Dim p As Integer = If(LinkedPipeNumber > 0, PipeIndexFromTag(LinkedPipeNumber), 0)
+        If p < 1 OrElse PipeObj(p) Is Nothing Then Return GetSpecialOutputTextNA()
+        If LinkLevel = optlevelEnum.optlevelDependentDesignCase Then Return "Design case of " & PipeObj(p).NumberAndName(True)
+        Return "Linked to " & PipeObj(p).NumberAndName(True)
+    End Function
+
+    ''' <summary>Drops the results of the last run (before the output windows are cleared).</summary>
+    Public Sub EraseSolverArrays()
+        Call ClearModelStatus(False)
+    End Sub
+
+    ''' <summary>Forgets the legs found for the last run; they are found again at the next one.</summary>
+    Public Sub ClearSolverLegObjs()
+        NumLegs = 0
+        LegType = Nothing
+    End Sub
+
+    ''' <summary>
+    ''' Brings the solver's view of the connections up to date after pipes or junctions were added
+    ''' back (undo) or a scenario was loaded: the result arrays no longer match the objects, so they
+    ''' are dropped, and the legs are found again at the next run.
+    ''' </summary>
+    Public Sub SetSolverObjConnectionIndexes(ByVal ObjType As Integer, ByVal ObjIndex As Integer)
+        Call ClearSolverLegObjs()
+        If (ObjType = objtypesEnum.objtypePipe And ObjIndex > PipeResults.GetUpperBound(0)) Or
+           (ObjType = objtypesEnum.objtypeJct And ObjIndex > JctResults.GetUpperBound(0)) Or
+           ObjType = objtypesEnum.objtypeBoth Then
+            Call ClearModelStatus(False)
+        End If
+    End Sub
+
 End Module

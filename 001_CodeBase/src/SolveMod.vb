@@ -138,7 +138,7 @@ Module SolveMod
     Public SolverMaxRelFlowImbalance As Double
 
     'Fluid model (ideal gas) used by the solver
-    Private FluidRg As Double 'ft-lbf/lbm-R
+    Friend FluidRg As Double 'ft-lbf/lbm-R
     Private FluidGamma As Double
     Private FluidMuRef As Double 'Sutherland reference viscosity, Pa-s
     Private FluidSutherlandS As Double 'K

@@ -215,7 +215,7 @@ Partial Friend Class SystemPropertiesForm_Arrow
 			'FIRST SEE IF IT IS A CHEMPAK FLUID AND SET TREE
 			''   NOTE: MUST HAVE AN ITEM AT IR = 0 SO SYSTEM WILL KNOW THIS IS NOT A MIXTURE
 			'=========================================================================================
-			Select Case .CPFluid_IR
+			Select Case .CPFluidIR
 					
 				Case Is > 0 'Single fluid
 					' Single-fluid keys are MixKey(0, 0) plus the IR, mixture parents use
@@ -317,7 +317,7 @@ Partial Friend Class SystemPropertiesForm_Arrow
 						MixtureCount = MixtureCount + 1
 						' IR 0 together with a mixture number is what AddFluidToTree reads back as
 						' a mixture; single fluids must keep a positive IR.
-						.CPFluid_IR = 0
+						.CPFluidIR = 0
 						' Mixtures are renumbered 1, 2, 3 in tree order on every save, so a number
 						' from an earlier save may now point at a different mixture.
 						.CPMixtureNumber = MixtureCount
@@ -335,7 +335,7 @@ Partial Friend Class SystemPropertiesForm_Arrow
 							If CountMixFluid <= .CPNumFluidsInMixture Then
 								.CPMixture(CountMixFluid).Fluidname = RemoveEndParentheticalString(CNode_Child.Text)
 								.CPMixture(CountMixFluid).FluidNameAlias = GetAliasName(.CPMixture(CountMixFluid).Fluidname)
-								.CPMixture(CountMixFluid).Fluid_IR = SysPropGetIR(CNode_Child.Name)
+								.CPMixture(CountMixFluid).FluidIR = SysPropGetIR(CNode_Child.Name)
 								.CPMixture(CountMixFluid).MixtureFraction = CSingle(CStr(CNode_Child.Tag), False, False)
 							End If
 							
@@ -344,7 +344,7 @@ Partial Friend Class SystemPropertiesForm_Arrow
 						.FluidName = CNode_Parent.Text
 						.FluidNameAlias = GetAliasName(.FluidName)
 						.CPMixtureNumber = 0
-						.CPFluid_IR = SysPropGetIR(CStr(CNode_Parent.Tag))
+						.CPFluidIR = SysPropGetIR(CStr(CNode_Parent.Tag))
 					End If
 					
 					' Every Chempak fluid gets the same temperature limits, in preferred unit 7.

@@ -9,8 +9,6 @@ Imports EGIS.ShapeFileLib
 Partial Friend Class SystemPropertiesForm_Arrow
 	Inherits System.Windows.Forms.Form
 	
-	Public WithEvents OPT_Database_AFTStandard As System.Windows.Forms.RadioButton
-	
 	Private Sub BTN_LoadFromFile_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_LoadFromFile.Click
 
 		'**********************************************************************
@@ -45,7 +43,7 @@ Partial Friend Class SystemPropertiesForm_Arrow
         Dim SameAsOtherMixture As SameAsOtherMixture
         Dim q As Integer
 
-        With MDI_Form.CMDialogOpen
+        With FORMMDI.CMDialogOpen
             .Title = "Load Fluids From File"
             .Filter = "Arrow (*.aro)|*.aro|All (*.*)|*.*"
             .DefaultExt = "aro"
@@ -64,7 +62,7 @@ Partial Friend Class SystemPropertiesForm_Arrow
             MsgBox(ReadBuf, MsgBoxStyle.Exclamation, AFTAppName)
             Exit Sub
         Else
-            FileName = MDI_Form.CMDialogOpen.FileName
+            FileName = FORMMDI.CMDialogOpen.FileName
 
             ' A missing file also exits silently, before anything is opened.
             If FileExists(FileName) Then
@@ -750,7 +748,7 @@ Partial Friend Class SystemPropertiesForm_Arrow
 
             FileClose(fnum)
 
-        ElseIf OPT_Database_AFTStandard.Checked Then 'Radio Button Selection
+        ElseIf OPT_Database_RENVEVIAStandard.Checked Then 'Radio Button Selection
 
             ' Hard assumption for the tag pattern to pull up the database number
             ' for the CustomFluid object array

@@ -24,7 +24,7 @@ Partial Friend Class SystemPropertiesForm_Arrow
 
         'Load database
         Select Case COMPDATA.SystemData.DatabaseSource
-            Case DataBaseSourceGPSA : OPT_Database_AFTStandard.Checked = True
+            Case DataBaseSourceGPSA : OPT_Database_RENVEVIAStandard.Checked = True
             Case DataBaseSourceChempak : OPT_Database_Chempak.Checked = True
             Case DataBaseSourceASME : OPT_Database_ASME.Checked = True
         End Select

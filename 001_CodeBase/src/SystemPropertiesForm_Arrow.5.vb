@@ -161,7 +161,7 @@ Partial Friend Class SystemPropertiesForm_Arrow
 		BTN_Search.Visible = False
 
         TVW_ProjectFluids.Nodes.Clear()
-        LoadFluidsIntoList(FluidListsEnum.eListRecentDatabase, LVW_AvailableFluids)
+        LoadFluidsIntoList(FluidPureAFT, LVW_AvailableFluids, False)
 
         EnableControlsInContainer(Me, FRM_PropertyAccuracy, False, False, True)
         EnableControlsInContainer(Me, FRM_SonicAccuracy, False, True, False)
@@ -304,7 +304,7 @@ ExitSub:
             WriteDebugLineToFile(msg, MsgClass, Usage)
         End If
         TVW_ProjectFluids.Nodes.Clear()
-        LoadFluidsIntoList(FluidListsEnum.eListRecentChemPak, LVW_AvailableFluids)
+        LoadFluidsIntoList(FluidPureChempak, LVW_AvailableFluids, False)
         If GeneralDebugFlag = gendebugEnum.gendebugCPLoad Then
             msg = "Back from LoadFluidsIntoList"
             MsgClass = 0

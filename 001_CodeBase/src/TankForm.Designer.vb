@@ -1,11 +1,13 @@
 Partial Friend Class TankForm
     Inherits System.Windows.Forms.Form
+    ' Set by the first disposing call of Dispose.
+    Private bt As Boolean
 
 #Region "Windows Form Designer generated code "
     <System.Diagnostics.DebuggerNonUserCode()> Public Sub New()
         MyBase.New()
-        RENVEVIAComboBoxesInitialized = False
-        RENVEVIAListBoxesInitialized = False
+        AFTComboBoxesInitialized = False
+        AFTListBoxesInitialized = False
         'This call is required by the Windows Form Designer.
         InitializeComponent()
         CMB_EventFirstObject_FirstEvent.BindStart()

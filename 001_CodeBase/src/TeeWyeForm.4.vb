@@ -266,6 +266,55 @@ Partial Friend Class TeeWyeForm
 		BTN_Jump.Enabled = False
 	End Sub
 	
+    ''' <summary>
+    ''' F2 toggles the highlighting of the inputs the junction needs; F5 (with Ctrl and/or Shift)
+    ''' jumps to the next or previous junction, F1 opens help; Ctrl+K does nothing here.
+    ''' </summary>
+    Private Sub TeeWyeForm_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+        Dim KeyCode As Integer = eventArgs.KeyCode
+        Dim InvColor As System.Drawing.Color
+
+        If EXE_Mode Then On Error Resume Next
+
+        Select Case KeyCode
+
+            Case System.Windows.Forms.Keys.F2
+                ' HighlightOn flips between 0 and -1 (False and True).
+                HighlightOn = Not HighlightOn
+                If HighlightOn <> ParameterData.Highlight Then
+                    Call FORMMDI.MNU_OptionsHighlight(True)
+                End If
+
+                If HighlightOn = True Then
+                    InvColor = GetHighlightColor()
+                Else
+                    InvColor = System.Drawing.SystemColors.Window
+                End If
+                TXT_Elevation.BackColor = InvColor
+
+            Case Else
+                If eventArgs.Modifiers = System.Windows.Forms.Keys.Control And eventArgs.KeyCode = System.Windows.Forms.Keys.K Then
+                    Exit Sub
+                End If
+                If KeyCode = System.Windows.Forms.Keys.F5 And MaxJctIndex > 1 And FormUsage <> specwinUsageEnum.specwinUsageNormalNoJump Then
+                    Select Case eventArgs.Modifiers
+                        Case System.Windows.Forms.Keys.Control
+                            JumpToJctIndex = FindNextJct(-CurrentJctIndex, False)
+                        Case System.Windows.Forms.Keys.Shift
+                            JumpToJctIndex = FindNextJct(CurrentJctIndex, True)
+                        Case System.Windows.Forms.Keys.Shift Or System.Windows.Forms.Keys.Control
+                            JumpToJctIndex = FindNextJct(-CurrentJctIndex, True)
+                        Case Else
+                            JumpToJctIndex = FindNextJct(CurrentJctIndex, False)
+                    End Select
+                    Call BTN_Jump_Click(BTN_Jump, New System.EventArgs())
+                ElseIf KeyCode = System.Windows.Forms.Keys.F1 Then
+                    Call BTN_Help_Click(BTN_Help, New System.EventArgs())
+                End If
+        End Select
+
+    End Sub
+
 	Private Sub ToggleHighlightTwice()
 		' Two F2 presses return the highlight to its starting state while running the key handler
 		' twice.
@@ -474,6 +523,36 @@ Partial Friend Class TeeWyeForm
 		If PipeTag = 0 Then Exit Sub
 		JumpToPipeIndex = PipeIndexFromTag(PipeTag)
 		BTN_Jump_Click(BTN_Jump, New System.EventArgs())
+	End Sub
+	
+	''' <summary>
+	''' Shows the one diagram that matches the chosen tee type (sharp, rounded, wye or area
+	''' change) and the arrangement Rotation (0 to 3, a quarter turn each); the others are
+	''' hidden.
+	''' </summary>
+	Private Sub ChangeGraphics()
+		Dim TypeName As String
+		Dim Pic As System.Windows.Forms.PictureBox
+		
+		If EXE_Mode Then On Error Resume Next
+		
+		If OPT_Type_Rounded.Checked Then
+			TypeName = "Rounded"
+		ElseIf OPT_Type_Wye.Checked Then
+			TypeName = "Wye"
+		ElseIf OPT_Type_AreaChange.Checked Then
+			TypeName = "AreaChange"
+		Else
+			TypeName = "Sharp"
+		End If
+		
+		For Each Pic In New System.Windows.Forms.PictureBox() {IMG_Tee_Sharp_0, IMG_Tee_Sharp_90, IMG_Tee_Sharp_180, IMG_Tee_Sharp_270, _
+		                                                       IMG_Tee_Rounded_0, IMG_Tee_Rounded_90, IMG_Tee_Rounded_180, IMG_Tee_Rounded_270, _
+		                                                       IMG_Tee_Wye_0, IMG_Tee_Wye_90, IMG_Tee_Wye_180, IMG_Tee_Wye_270, _
+		                                                       IMG_Tee_AreaChange_0, IMG_Tee_AreaChange_90, IMG_Tee_AreaChange_180, IMG_Tee_AreaChange_270}
+			Pic.Visible = (Pic.Name = "IMG_Tee_" & TypeName & "_" & CStr(((Rotation Mod 4 + 4) Mod 4) * 90))
+		Next Pic
+		
 	End Sub
 	
 	Private Sub OPT_Type_AreaChange_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles OPT_Type_AreaChange.CheckedChanged

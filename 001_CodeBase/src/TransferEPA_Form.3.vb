@@ -404,7 +404,7 @@ Partial Friend Class TransferEPA_Form
                         ' counter.
                         If JUNCTION.JTank.UseTankVolumeData = 1 Then
                             'Using tank data for a curve
-                            Dim rds As RawDataSet = JUNCTION.JTank.TankVolumeData
+                            Dim rds As CRawDataSet = JUNCTION.JTank.TankVolumeData
 
                             NumCurves = NumCurves + 1
                             EPA.AddVolCurveExport(rds, CStr(NumCurves))

@@ -38,6 +38,52 @@ Partial Friend Class TransferEPA_Form
         GPV
         CV
     End Enum
+
+    ' Tank settings the export reads (CJctTank.TankType 0 is an open reservoir; LiquidSurfaceType 0
+    ' gives the liquid surface as an elevation, 1 as a height above the tank bottom).
+    Private Enum TankTypes
+        RESERVOIR = 0
+    End Enum
+
+    Private Enum LiquidSurfaceTypes
+        HEAD_ABOVE_ELEVATION_DATUM = 0
+    End Enum
+#End Region
+
+#Region "File dialogs"
+    ''' <summary>
+    ''' Shows the main window's open dialog; the chosen file is then FORMMDI.CMDialogOpen.FileName.
+    ''' </summary>
+    Private Function DisplayOpenFileDialog(ByVal Title As String, ByVal Filter As String, ByVal DefaultExt As String, ByVal FileName As String,
+                                           ByVal Owner As IWin32Window, Optional ByVal InitialDirectory As String = Nothing) As DialogResult
+        With FORMMDI.CMDialogOpen
+            .Title = Title
+            .Filter = Filter
+            .FilterIndex = 1
+            .DefaultExt = DefaultExt
+            .FileName = FileName
+            .CheckFileExists = True
+            If InitialDirectory IsNot Nothing Then .InitialDirectory = InitialDirectory
+            Return .ShowDialog(Owner)
+        End With
+    End Function
+
+    ''' <summary>
+    ''' Shows the main window's save dialog; the chosen file is then FORMMDI.CMDialogSave.FileName.
+    ''' </summary>
+    Private Function DisplaySaveFileDialog(ByVal Title As String, ByVal Filter As String, ByVal DefaultExt As String, ByVal FileName As String,
+                                           ByVal Owner As IWin32Window, Optional ByVal InitialDirectory As String = Nothing, Optional ByVal OverwritePrompt As Boolean = True) As DialogResult
+        With FORMMDI.CMDialogSave
+            .Title = Title
+            .Filter = Filter
+            .FilterIndex = 1
+            .DefaultExt = DefaultExt
+            .FileName = FileName
+            .OverwritePrompt = OverwritePrompt
+            If InitialDirectory IsNot Nothing Then .InitialDirectory = InitialDirectory
+            Return .ShowDialog(Owner)
+        End With
+    End Function
 #End Region
 
 #Region "EPA_Info members"
@@ -351,28 +397,29 @@ Partial Friend Class TransferEPA_Form
         End Function
 
         ''' <summary>
-        ''' A node's coordinate, if it has one.
+        ''' The coordinate entered for the item numbered Number under the ID Name, if any.
         ''' </summary>
-        Private Function NodeCoord(ByVal Number As Integer) As EPA_Coordinate
+        Private Function NamedCoord(ByVal Name As String, ByVal Number As Integer) As EPA_Coordinate
+            If Name Is Nothing OrElse Name = "" Then Return Nothing
             For i As Integer = 0 To coord.Length - 1
-                If coord(i) IsNot Nothing AndAlso coord(i).Number = Number Then Return coord(i)
+                If coord(i) IsNot Nothing AndAlso coord(i).Name = Name AndAlso coord(i).Number = Number Then Return coord(i)
             Next
             Return Nothing
         End Function
 
         ''' <summary>
-        ''' Pumps are links in EPANET. Each pump takes the elevation of its start node, and a
-        ''' position midway between its end nodes when both have coordinates.
+        ''' Pumps are links in EPANET. Each pump takes the elevation of its start node; a pump that
+        ''' has a place of its own in [COORDINATES] (a pump written with its bookend junctions) keeps
+        ''' that place. The others are placed between their end nodes when the junction list is made.
         ''' </summary>
         Friend Sub AdjustPumps()
             For i As Integer = 1 To pumps.Length - 1
                 With pumps(i)
                     .Elevation = NodeElevation(.StartNode)
-                    Dim StartCoord As EPA_Coordinate = NodeCoord(.StartNode)
-                    Dim EndCoord As EPA_Coordinate = NodeCoord(.EndNode)
-                    If StartCoord IsNot Nothing And EndCoord IsNot Nothing Then
-                        .XCoord = (StartCoord.X + EndCoord.X) / 2
-                        .YCoord = (StartCoord.Y + EndCoord.Y) / 2
+                    Dim OwnCoord As EPA_Coordinate = NamedCoord(.Name, .Number)
+                    If OwnCoord IsNot Nothing Then
+                        .XCoord = OwnCoord.X
+                        .YCoord = OwnCoord.Y
                         .PumpCoordinatesSet = True
                     End If
                 End With
@@ -386,11 +433,10 @@ Partial Friend Class TransferEPA_Form
             For i As Integer = 1 To valves.Length - 1
                 With valves(i)
                     .Elevation = NodeElevation(.StartNode)
-                    Dim StartCoord As EPA_Coordinate = NodeCoord(.StartNode)
-                    Dim EndCoord As EPA_Coordinate = NodeCoord(.EndNode)
-                    If StartCoord IsNot Nothing And EndCoord IsNot Nothing Then
-                        .XCoord = (StartCoord.X + EndCoord.X) / 2
-                        .YCoord = (StartCoord.Y + EndCoord.Y) / 2
+                    Dim OwnCoord As EPA_Coordinate = NamedCoord(.Name, .Number)
+                    If OwnCoord IsNot Nothing Then
+                        .XCoord = OwnCoord.X
+                        .YCoord = OwnCoord.Y
                         .ValveCoordinatesSet = True
                     End If
                 End With

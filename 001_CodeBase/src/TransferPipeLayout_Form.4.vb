@@ -74,45 +74,45 @@ Partial Friend Class TransferPipeLayout_Form
                     Select Case PCFObj.PCFObjectType
                         Case PCFObjectTypeEnum.Bend
                             ' Picking the junction type that matches the component's own kind
-                            ' stores NONE_DEFINED rather than that type; the Branch, Reducer, Tee
+                            ' stores NONE rather than that type; the Branch, Reducer, Tee
                             ' and Valve cases follow the same rule.
                             If AFTObjectType = JunctionTypeEnum.ELBOW Then
-                                AFTObjectType = JunctionTypeEnum.NONE_DEFINED
+                                AFTObjectType = JunctionTypeEnum.NONE
                             End If
                             PCFObj.PCFObjectTypeOverride = AFTObjectType
                             grdPCFObjects.Cell(0, I, 3) = MenuTextString
                         Case PCFObjectTypeEnum.Branch
                             If AFTObjectType = JunctionTypeEnum.BRANCH Then
-                                AFTObjectType = JunctionTypeEnum.NONE_DEFINED
+                                AFTObjectType = JunctionTypeEnum.NONE
                             End If
                             PCFObj.PCFObjectTypeOverride = AFTObjectType
                             grdPCFObjects.Cell(0, I, 3) = MenuTextString
                         Case PCFObjectTypeEnum.Reducer
                             If AFTObjectType = JunctionTypeEnum.AREA_CHANGE Then
-                                AFTObjectType = JunctionTypeEnum.NONE_DEFINED
+                                AFTObjectType = JunctionTypeEnum.NONE
                             End If
                             PCFObj.PCFObjectTypeOverride = AFTObjectType
                             grdPCFObjects.Cell(0, I, 3) = MenuTextString
                         Case PCFObjectTypeEnum.Tee
                             If AFTObjectType = JunctionTypeEnum.TEE_AND_WYE Then
-                                AFTObjectType = JunctionTypeEnum.NONE_DEFINED
+                                AFTObjectType = JunctionTypeEnum.NONE
                             End If
                             PCFObj.PCFObjectTypeOverride = AFTObjectType
                             grdPCFObjects.Cell(0, I, 3) = MenuTextString
                         Case PCFObjectTypeEnum.Valve
                             If AFTObjectType = JunctionTypeEnum.VALVE Then
-                                AFTObjectType = JunctionTypeEnum.NONE_DEFINED
+                                AFTObjectType = JunctionTypeEnum.NONE
                             End If
                             PCFObj.PCFObjectTypeOverride = AFTObjectType
                             grdPCFObjects.Cell(0, I, 3) = MenuTextString
                         Case PCFObjectTypeEnum.Pipe
                             ' A pipe keeps 999 only for "None"; any other choice stores
-                            ' NONE_DEFINED and shows "Pipe" in column 3, not the menu text.
+                            ' NONE and shows "Pipe" in column 3, not the menu text.
                             If AFTObjectType = 999 Then
                                 AFTObjectType = 999
                                 grdPCFObjects.Cell(0, I, 3) = "None"
                             Else
-                                AFTObjectType = JunctionTypeEnum.NONE_DEFINED
+                                AFTObjectType = JunctionTypeEnum.NONE
                                 grdPCFObjects.Cell(0, I, 3) = "Pipe"
                             End If
                             PCFObj.PCFObjectTypeOverride = AFTObjectType

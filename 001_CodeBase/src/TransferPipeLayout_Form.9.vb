@@ -40,8 +40,8 @@ Partial Friend Class TransferPipeLayout_Form
             pipeindex = 0
             btn_Import.Enabled = False
 
-            Dim ProgressBar As General_ProgressBar_Form
-            ProgressBar = New General_ProgressBar_Form()
+            Dim ProgressBar As ProgressBarForm
+            ProgressBar = New ProgressBarForm()
             ProgressBar.StartPosition = FormStartPosition.CenterScreen
             ProgressBar.SetUpProgressBarForm(GlobalDeclarations.AFTAppName, "Creating Pipes and Junctions. Please Wait...", PCFObjs.Count, True)
             ProgressBar.Show()
@@ -400,7 +400,7 @@ SkipObject:
         Try
             For JctIndex = 1 To MaxJctIndex
                 tmpNum = CInt(Str(JctObj(JctIndex).Number))
-                Select Case JctObj(JctIndex).JctType()
+                Select Case JctObj(JctIndex).JctType
                     Case JunctionTypeEnum.BRANCH
                         If JctObj(JctIndex).SecondElevationUsed <> 0 Then
                             ' Runs from 0 up to and including NumberOfPipes. Units are set on

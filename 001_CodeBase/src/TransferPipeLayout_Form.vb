@@ -36,6 +36,20 @@ Partial Friend Class TransferPipeLayout_Form
     ''' </summary>
     Public Property FormUsage As FormUsageEnum = FormUsageEnum.FormUsageENumPCF
     Friend PCFObjs As PCFObjects
+    ''' <summary>
+    ''' SetFormStyles styles: 0 is the program's standard window, PopupForm a dialog without its
+    ''' grid colouring.
+    ''' </summary>
+    Private Enum FormStyleEnum
+        PopupForm = 1
+    End Enum
+    ''' <summary>
+    ''' The folder last browsed to for each import format, offered again the next time.
+    ''' </summary>
+    Friend Shared LastEPAImportDirectory As String = ""
+    Friend Shared LastPCFImportDirectory As String = ""
+    Friend Shared LastCNFImportDirectory As String = ""
+    Friend Shared LastGISImportDirectory As String = ""
     Private SimpleSize As Size
 
     ''' <summary>

@@ -529,7 +529,7 @@ End Sub
                 ' A UnitType of -1 means the parameter has no unit list. The list stays empty, and
                 ' only the label and description are filled.
                 If mvarParamPointer.UnitType <> -1 Then
-                    Call LoadUnitsInControl(Me.LST_Units, mvarParamPointer.UnitType)
+                    Call UNITS.LoadUnitsInList(Me.LST_Units, mvarParamPointer.UnitType)
                     bOK = Change_ListBox_ListIndex(Me.LST_Units, sDunit, False, False, False)
                 End If
             Case OutputForm.outputgridEnum.OutputPipeTransGrid
@@ -538,7 +538,7 @@ End Sub
                 LBL_Grid.Text = mvarParamPointer.HeaderText(sDunit)
                 LBL_Description.Text = mvarParamPointer.Description
                 If mvarParamPointer.UnitType <> -1 Then
-                    Call LoadUnitsInControl(Me.LST_Units, mvarParamPointer.UnitType)
+                    Call UNITS.LoadUnitsInList(Me.LST_Units, mvarParamPointer.UnitType)
                     bOK = Change_ListBox_ListIndex(Me.LST_Units, sDunit, False, False, False)
                 End If
             Case OutputForm.outputgridEnum.OutputJuncGrid
@@ -547,7 +547,7 @@ End Sub
                 LBL_Grid.Text = mvarParamPointer.HeaderText(sDunit)
                 LBL_Description.Text = mvarParamPointer.Description
                 If mvarParamPointer.UnitType <> -1 Then
-                    Call LoadUnitsInControl(Me.LST_Units, mvarParamPointer.UnitType)
+                    Call UNITS.LoadUnitsInList(Me.LST_Units, mvarParamPointer.UnitType)
                     bOK = Change_ListBox_ListIndex(Me.LST_Units, sDunit, False, False, False)
                 End If
             Case OutputForm.outputgridEnum.OutputJunctransGrid
@@ -556,7 +556,7 @@ End Sub
                 LBL_Grid.Text = mvarParamPointer.HeaderText(sDunit)
                 LBL_Description.Text = mvarParamPointer.Description
                 If mvarParamPointer.UnitType <> -1 Then
-                    Call LoadUnitsInControl(Me.LST_Units, mvarParamPointer.UnitType)
+                    Call UNITS.LoadUnitsInList(Me.LST_Units, mvarParamPointer.UnitType)
                     bOK = Change_ListBox_ListIndex(Me.LST_Units, sDunit, False, False, False)
                 End If
             Case OutputForm.outputgridEnum.OutputPipeInternalGrid
@@ -565,7 +565,7 @@ End Sub
                 LBL_Grid.Text = mvarParamPointer.HeaderText(sDunit)
                 LBL_Description.Text = mvarParamPointer.Description
                 If mvarParamPointer.UnitType <> -1 Then
-                    Call LoadUnitsInControl(Me.LST_Units, mvarParamPointer.UnitType)
+                    Call UNITS.LoadUnitsInList(Me.LST_Units, mvarParamPointer.UnitType)
                     bOK = Change_ListBox_ListIndex(Me.LST_Units, sDunit, False, False, False)
                 End If
             Case OutputForm.outputgridEnum.OutputPipeOptGrid
@@ -574,7 +574,7 @@ End Sub
                 LBL_Grid.Text = mvarParamPointer.HeaderText(sDunit)
                 LBL_Description.Text = mvarParamPointer.Description
                 If mvarParamPointer.UnitType <> -1 Then
-                    Call LoadUnitsInControl(Me.LST_Units, mvarParamPointer.UnitType)
+                    Call UNITS.LoadUnitsInList(Me.LST_Units, mvarParamPointer.UnitType)
                     bOK = Change_ListBox_ListIndex(Me.LST_Units, sDunit, False, False, False)
                 End If
             Case OutputForm.outputgridEnum.OutputPipeHeatTransferGrid
@@ -584,7 +584,7 @@ End Sub
                 LBL_Grid.Text = mvarParamPointer.HeaderText(sDunit)
                 LBL_Description.Text = mvarParamPointer.Description
                 If mvarParamPointer.UnitType <> -1 Then
-                    Call LoadUnitsInControl(Me.LST_Units, mvarParamPointer.UnitType)
+                    Call UNITS.LoadUnitsInList(Me.LST_Units, mvarParamPointer.UnitType)
                     bOK = Change_ListBox_ListIndex(Me.LST_Units, sDunit, False, False, False)
                 End If
             Case OutputForm.outputgridEnum.OutputSumGrid
@@ -620,7 +620,7 @@ End Sub
                 LBL_Grid.Text = mvarParamPointer.HeaderText(sDunit)
                 LBL_Description.Text = mvarParamPointer.Description
                 If mvarParamPointer.UnitType <> -1 Then
-                    Call LoadUnitsInControl(Me.LST_Units, mvarParamPointer.UnitType)
+                    Call UNITS.LoadUnitsInList(Me.LST_Units, mvarParamPointer.UnitType)
                     bOK = Change_ListBox_ListIndex(Me.LST_Units, sDunit, False, False, False)
                 End If
             Case OutputForm.outputgridEnum.OutputSlurryGrid
@@ -629,7 +629,7 @@ End Sub
                 LBL_Grid.Text = mvarParamPointer.HeaderText(sDunit)
                 LBL_Description.Text = mvarParamPointer.Description
                 If mvarParamPointer.UnitType <> -1 Then
-                    Call LoadUnitsInControl(Me.LST_Units, mvarParamPointer.UnitType)
+                    Call UNITS.LoadUnitsInList(Me.LST_Units, mvarParamPointer.UnitType)
                     bOK = Change_ListBox_ListIndex(Me.LST_Units, sDunit, False, False, False)
                 End If
             Case OutputForm.outputgridEnum.OutputSlurryTransGrid
@@ -638,7 +638,7 @@ End Sub
                 LBL_Grid.Text = mvarParamPointer.HeaderText(sDunit)
                 LBL_Description.Text = mvarParamPointer.Description
                 If mvarParamPointer.UnitType <> -1 Then
-                    Call LoadUnitsInControl(Me.LST_Units, mvarParamPointer.UnitType)
+                    Call UNITS.LoadUnitsInList(Me.LST_Units, mvarParamPointer.UnitType)
                     bOK = Change_ListBox_ListIndex(Me.LST_Units, sDunit, False, False, False)
                 End If
         End Select

@@ -305,7 +305,7 @@ Partial Friend Class ValveForm
 		JumpToJctIndex = 0 ' Zero out the jump-to junction option
 		JumpToPipeIndex = 0
 		
-		If Not AFTListBoxesInitialized Then Me.ForeColor = System.Drawing.SystemColors.WindowText
+		If Not RENVEVIAListBoxesInitialized Then Me.ForeColor = System.Drawing.SystemColors.WindowText
         SetFormObj()
 
 		RawDataFileName = "None"

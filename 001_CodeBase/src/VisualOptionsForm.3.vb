@@ -119,7 +119,7 @@ Partial Friend Class VisualOptionsForm
                         I = LST_PipeResults.AFTList(J).Value
                         .PipeParameters(InOutType, Count) = COMPDATA.OutputData.DisplayOrderPipe(I).ParamID
                         .PipeUnits(InOutType, Count) = COMPDATA.OutputData.DisplayOrderPipe(I).OutputDisplayUnits
-                    ElseIf InOutType = GRAPHICS.VRModeEnum.ModePreProcess And .VRParamFilter(InOutType) = OutputFilter_Control Then
+                    ElseIf InOutType = GRAPHICS.VRModeEnum.ModeTransientOutput And .VRParamFilter(InOutType) = OutputFilter_Control Then
                         I = LST_PipeResults.AFTList(J).Value
                         ' A negative list value keeps its sign: -3 stores the negated ParamID of
                         ' DisplayOrderPipeTrans(3) with that entry's units. Zero also takes the

@@ -80,6 +80,41 @@ Imports System.Drawing.Drawing2D
         End Get
     End Property
 
+    ''' <summary>
+    ''' Where the parameter of list value ListValue stands among the parameters the visual report
+    ''' shows in mode InOutType (1-based), 0 when it is not shown. ObjType is 2 for pipes, 1 for
+    ''' junctions; with the output control filter in steady output the list value is a place in
+    ''' the output display order, as TransferInOutTypeParameters stores it.
+    ''' </summary>
+    Private Function IsParameterShownInVR(ByVal ObjType As Integer, ByVal InOutType As Integer, ByVal Filter As Integer, ByVal ListValue As Integer) As Integer
+        Dim ParamID As Integer = ListValue
+        Dim i As Integer
+        With VisualOutput
+            If .NumPipeParams Is Nothing Then Return 0
+            If ObjType = 2 Then
+                If InOutType = GRAPHICS.VRModeEnum.ModeSteadyOutput And Filter = OutputFilter_Control Then
+                    ParamID = COMPDATA.OutputData.DisplayOrderPipe(ListValue).ParamID
+                ElseIf InOutType = GRAPHICS.VRModeEnum.ModeTransientOutput And Filter = OutputFilter_Control Then
+                    ' A list value of 0 or less stores the negated ID, as TransferInOutTypeParameters does.
+                    If ListValue > 0 Then
+                        ParamID = COMPDATA.OutputData.DisplayOrderPipeTrans(ListValue).ParamID
+                    Else
+                        ParamID = -COMPDATA.OutputData.DisplayOrderPipeTrans(Math.Abs(ListValue)).ParamID
+                    End If
+                End If
+                For i = 1 To .NumPipeParams(InOutType)
+                    If .PipeParameters(InOutType, i) = ParamID Then Return i
+                Next i
+            Else
+                If InOutType = GRAPHICS.VRModeEnum.ModeSteadyOutput And Filter = OutputFilter_Control Then ParamID = COMPDATA.OutputData.DisplayOrderJct(ListValue).ParamID
+                For i = 1 To .NumJctParams(InOutType)
+                    If .JctParameters(InOutType, i) = ParamID Then Return i
+                Next i
+            End If
+        End With
+        Return 0
+    End Function
+
     ''' <summary>Puts the items of LocalList in alphabetical order of their names; values and check marks go with them.</summary>
     Private Sub SortListBox(ByVal LocalList As AFTCheckedListBox)
         Dim Checked As New List(Of AFTListItem)

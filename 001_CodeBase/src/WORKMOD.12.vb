@@ -7,6 +7,17 @@ Imports Northwoods.Go
 Imports Northwoods.Go.Draw
 Imports MatLibArrow6
 Partial Module WORKMOD
+
+    ' The copy levels of CJctCommon.CopyMeFrom and CPipe.CopyMeFrom (a higher level copies less);
+    ' All copies everything, the number and the connections included.
+    Friend Enum JctEditCode
+        jeAll = 0
+    End Enum
+
+    Friend Enum PipeEditCode
+        pipeAll = 0
+    End Enum
+
     Public Sub WorkspaceDelete(Optional ByVal Prompt As Boolean = True)
         '-----------------------------------------------------------------
         'Deletes the currently selected objects on the workspace.  It will

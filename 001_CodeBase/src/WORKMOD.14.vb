@@ -496,7 +496,7 @@ Partial Module WORKMOD
                 ' second parse as well.
                 Pointer = 1
                 MyRawDataSet.ParseDataSetData(RawDataLine(FoundAtIndex), Pointer, True)
-                NeedNewSet = RawDataManager.Item(RDSetIndex).HasDataChanged(MyRawDataSet)
+                NeedNewSet = RawDataManager.RawDataSet(RDSetIndex).HasDataChanged(MyRawDataSet)
                 MyRawDataSet = Nothing
             End If
             If NeedNewSet Then
@@ -506,7 +506,7 @@ Partial Module WORKMOD
                 RDSIndex = RawDataManager.CreateRawDataSet(RawDataNewKey(FoundAtIndex))
                 'use the RawDataSet object to parse the info and store data
                 Pointer = 1
-                RawDataManager.Item(RDSIndex).ParseDataSetData(RawDataLine(FoundAtIndex), Pointer, True)
+                RawDataManager.RawDataSet(RDSIndex).ParseDataSetData(RawDataLine(FoundAtIndex), Pointer, True)
 
             Else
                 'No new RawDataset is necessary: Use OldKey !
@@ -564,6 +564,11 @@ Partial Module WORKMOD
     ''  Spec Form, but once we have started a spec window, assume it stays (for this usage type).
     '   Private subs may assume that the spec window is in its original usage and skip setting
     '   of SpecWindowUsageFlag
+    ''' <summary>Opens the spec window of the selected object at its default place (-1, -1) for usage.</summary>
+    Sub OpenSpecWindow(Optional ByVal usage As specwinUsageEnum = specwinUsageEnum.specwinUsageNormal)
+        OpenSpecWindow(-1, -1, usage)
+    End Sub
+
     Sub OpenSpecWindow(ByRef PipeLeftShow As Single, ByRef PipeTopShow As Single, _
                       Optional ByRef SpecWindowUsageFlag As specwinUsageEnum = specwinUsageEnum.specwinUsageNormal)
 

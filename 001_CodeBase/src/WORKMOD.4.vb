@@ -416,6 +416,15 @@ Partial Module WORKMOD
     End Sub
 
     ''' <summary>
+    ''' Empties the workspace selection, on the diagram and in the selection arrays and flags, so
+    ''' that the objects a paste creates become the selection.
+    ''' </summary>
+    Public Sub EliminateSelection()
+        If Not FORMWorkspace Is Nothing Then FORMWorkspace.DiagramWS.Selection.Clear()
+        NoItemsSelected()
+    End Sub
+
+    ''' <summary>
     ''' Empties the selection. With SetTemporaryOnly, counts and arrays are cleared, but the
     ''' selection is not saved and each object's Selected flag stays set.
     ''' </summary>

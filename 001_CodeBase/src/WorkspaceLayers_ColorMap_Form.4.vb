@@ -580,7 +580,7 @@ Partial Friend Class WorkspaceLayers_ColorMap_Form
         Dim msg As New StringBuilder()
         msg.Append("All current text locations will be reset to ").Append(AFTAppName).AppendLine(" default values.").AppendLine("Do you want to continue?")
 
-        Dim answer As DialogResult = ShowMessage(msg, MessageBoxButtons.YesNo, MessageBoxIcon.Warning, Me)
+        Dim answer As DialogResult = ShowMessage(msg.ToString(), MessageBoxButtons.YesNo, MessageBoxIcon.Warning, Me)
 
         If answer = Windows.Forms.DialogResult.Yes Then
 

@@ -125,7 +125,7 @@ Partial Public Class Workspace_Layers_PipeJunction_UC
 
         tb_DefaultsPipeRENVEVIA.Text = AppName & " Defaults"
         tb_DefaultsJctRENVEVIA.Text = AppName & " Defaults"
-        m_DefaultsAFT.Text = "Reset New Pipe/Junction Settings To " & AppName & " Defaults"
+        m_DefaultsRENVEVIA.Text = "Reset New Pipe/Junction Settings To " & AppName & " Defaults"
         'Check to see whether this is a valid layer for settings
         If 1 > CurrentLayerRow.LayerID Or CurrentLayerRow.LayerCategory <> 0 Then
             'Disable if not.
@@ -215,12 +215,12 @@ Partial Public Class Workspace_Layers_PipeJunction_UC
         End If
         ' LoadFlag is still True here, so any SettingsSave reached through these handlers returns
         ' without writing.
-        If SelectedObjs.NumSelectedPipes > 0 Then
+        If NumberSelectedPipes > 0 Then
             tb_PipesWorkspace_Click(Nothing, Nothing)
         Else
             tb_PipesNone_Click(Nothing, Nothing)
         End If
-        If SelectedObjs.NumSelectedJcts > 0 Then
+        If NumberSelectedJunctions > 0 Then
             tb_JctsWorkspace_Click(Nothing, Nothing)
         Else
             tb_JctsNone_Click(Nothing, Nothing)

@@ -307,7 +307,7 @@ Partial Public Class Workspace_Layers_UC
     End Sub
 
     Private Sub BarButtonItem10_ItemClick(sender As Object, e As ItemClickEventArgs) Handles BarButtonItem10.ItemClick
-        Dim csv As String = DatasetToCSV(WorkspaceLayersDS)
+        Dim csv As String = DatasetToCSV(WorkspaceLayersDS).ToString()
         MsgBox(csv)
     End Sub
 

@@ -313,6 +313,11 @@ Friend Class cGraphTransient
 
     End Sub
 
+    ''' <summary>True for even numbers (0, 2, 4 ...), also negative ones.</summary>
+    Private Shared Function IsEvenNumber(ByVal Number As Integer) As Boolean
+        Return Number Mod 2 = 0
+    End Function
+
     Public Sub New()
         ' A value of 1 draws every point. LoadChart steps through points by this value, so 3 draws
         ' points 1, 4, 7 and so on.
