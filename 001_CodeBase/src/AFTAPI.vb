@@ -243,7 +243,7 @@ Module AFTAPI
 
         Public Function AFTAPIModelRunStatus() As CodeBase.AFTAPI.SolverStatus Implements CodeBase.AFTAPI.IAFTAPI.AFTAPIModelRunStatus
 
-            If Not (FORMIterate Is Nothing) AndAlso FORMIterate.SolutionFormStatus = SolutionProgress_Form.solutionformEnum.solutionformRunning Then
+            If Not (FORMIterate Is Nothing) AndAlso FORMIterate.SolutionFormStatus = IterateForm.solutionformEnum.solutionformRunning Then
                 Return SolverStatus.Running
 
             ElseIf OutputData.IsThereOutput Then
@@ -748,7 +748,7 @@ Module AFTAPI
                 End If
 
                 For i As Integer = 1 To .NumScenarios
-                    If .Scenario(i).Name = NewName And .Scenario(i).Parent() = .Scenario(Index).Parent Then NameIsUnique = False
+                    If .Scenario(i).Name = NewName And .Scenario(i).Parent = .Scenario(Index).Parent Then NameIsUnique = False
                 Next
 
                 If Not NameIsUnique Then Return "Error: A scenario with the given name and path already exists"

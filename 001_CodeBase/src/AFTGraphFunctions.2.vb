@@ -192,7 +192,7 @@ Partial Module RENVEVIAGraphFunctions
                         ReDim .dEGL(NewQty + 1)
                         ReDim .PumpdH(NewQty + 1)
                         ReDim .SystemdH(NewQty + 1)
-                        .PumpStationPipingdP = New RawDataSet
+                        .PumpStationPipingdP = New CRawDataSet
                         ' Seeds a (0, 0) point so interpolation at the end-of-curve flow has a
                         ' low-flow anchor.
                         .PumpStationPipingdP.AddXYData(0, 0, 1, 0, False)
@@ -414,5 +414,38 @@ Partial Module RENVEVIAGraphFunctions
 
     End Function
 
+    ''' <summary>
+    ''' The pump curves of the one pump on a pump-vs-system graph: its curve at operating speed,
+    ''' then at full and at minimum speed where its curve set asks for them. With one pump in the
+    ''' instruction the multi-pump builder draws exactly that pump's curves.
+    ''' </summary>
+    Public Function BuildPvSSeries_SinglePump_PumpCurve(ByVal Instruction As RENVEVIAGraphInstruction_PumpvSystem, ByVal PumpTag As Integer) As List(Of RENVEVIASeries)
+
+        Dim AllSeries As New List(Of RENVEVIASeries)
+        Dim CurveSet As RENVEVIAGraphInstruction_PumpvSystem.PumpSystemCurveSeriesSet = Instruction.PumpCurveSetByTag(PumpTag)
+
+        ' In this mode ShowCatalog, not ShowCurve, decides whether the as-defined curve is drawn.
+        Dim ShowOriginalCurves As Boolean = If(EnableMisaVoFeatures, CurveSet.ShowCatalog, CurveSet.ShowCurve)
+
+        AllSeries.AddRange(BuildPvSSeries_MultiPump_PumpCurve(Instruction, CurveSet.ShowCorrected, ShowOriginalCurves, Graph.AORPORProcessor.PumpSpeedEnum.None))
+        If CurveSet.Show100Curve Then
+            AllSeries.AddRange(BuildPvSSeries_MultiPump_PumpCurve(Instruction, CurveSet.ShowCorrected, ShowOriginalCurves, Graph.AORPORProcessor.PumpSpeedEnum.FullSpeed))
+        End If
+        If CurveSet.ShowMinCurve Then
+            AllSeries.AddRange(BuildPvSSeries_MultiPump_PumpCurve(Instruction, CurveSet.ShowCorrected, ShowOriginalCurves, Graph.AORPORProcessor.PumpSpeedEnum.MinSpeed))
+        End If
+
+        Return AllSeries
+
+    End Function
+
+    ''' <summary>
+    ''' The efficiency curve of the one pump on a pump-vs-system graph, built as for several pumps.
+    ''' </summary>
+    Public Function BuildPvSSeries_SinglePump_PumpEfficiencyCurve(ByVal Instruction As RENVEVIAGraphInstruction_PumpvSystem, ByVal PumpTag As Integer) As List(Of RENVEVIASeries)
+
+        Return BuildPvSSeries_MultiPump_EfficiencyCurve(Instruction)
+
+    End Function
 
 End Module

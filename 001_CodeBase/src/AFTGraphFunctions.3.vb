@@ -275,7 +275,7 @@ Partial Module RENVEVIAGraphFunctions
                         ReDim .dEGL(.NumFlowPoints)
                         ReDim .PumpdH(.NumFlowPoints)
                         ReDim .SystemdH(.NumFlowPoints)
-                        .PumpStationPipingdP = New RawDataSet
+                        .PumpStationPipingdP = New CRawDataSet
                         .PumpStationPipingdP.AddXYData(0, 0, 1, 0, False)
                     End With
                 Next

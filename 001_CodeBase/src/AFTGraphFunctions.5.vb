@@ -10,15 +10,15 @@ Partial Module RENVEVIAGraphFunctions
 #Region "Pump vs System Code"
 
   'Composite pump curve
-  Private Function GetCompositeCurveRawData(PumpWorkingDataByTag As Dictionary(Of Integer, PvS_PumpWorkingData), ByRef Instruction As RENVEVIAGraphInstruction_PumpvSystem, ByRef ErrFlag As Boolean, GetCorrectedCurve As Boolean) As RawDataSet
+  Private Function GetCompositeCurveRawData(PumpWorkingDataByTag As Dictionary(Of Integer, PvS_PumpWorkingData), ByRef Instruction As RENVEVIAGraphInstruction_PumpvSystem, ByRef ErrFlag As Boolean, GetCorrectedCurve As Boolean) As CRawDataSet
 
     Dim CompositeExplanation As StringBuilder = Instruction.CurveExplanation
-    Dim RawData As New RawDataSet
+    Dim RawData As New CRawDataSet
 
     ' Use one Y group for the composite curve plus one per pump. This must match the group numbers
     ' used when filling the data.
     RawData.ResetNumYGroups(PumpWorkingDataByTag.Count + 1)
-    Dim CorrectedRawData As New RawDataSet
+    Dim CorrectedRawData As New CRawDataSet
     If GetCorrectedCurve Then
       CorrectedRawData.ResetNumYGroups(PumpWorkingDataByTag.Count + 1)
     End If
@@ -200,7 +200,7 @@ Partial Module RENVEVIAGraphFunctions
 
   End Function
 
-  Private Function FindPumpFlowForGivenDP(ByRef JctIndex As Integer, ByRef Speed As Single, ByRef DPTarget As Single, ByRef ErrFlag As Boolean, Optional ByRef FlowGuess As Single = 0, Optional ByRef ShowCorrectedCurves As Boolean = False, Optional ByRef PumpStationPipingdP As RawDataSet = Nothing) As Single
+  Private Function FindPumpFlowForGivenDP(ByRef JctIndex As Integer, ByRef Speed As Single, ByRef DPTarget As Single, ByRef ErrFlag As Boolean, Optional ByRef FlowGuess As Single = 0, Optional ByRef ShowCorrectedCurves As Boolean = False, Optional ByRef PumpStationPipingdP As CRawDataSet = Nothing) As Single
     Dim INCREMENT As Single = 0.1
     Const SOLUTION_TOLERANCE As Single = 0.001
     Dim Deviation As Single = 1000
@@ -556,6 +556,27 @@ Partial Module RENVEVIAGraphFunctions
     End Select
   End Sub
 
+  ''' <summary>
+  ''' The curves of an interstage bleed pump, in the order BuildPvSSeries_Interstage_AllCurves reads
+  ''' them: bleed head, discharge head with the bleed closed, discharge head with the bleed open,
+  ''' then the bleed and discharge operating points. This program's pumps have no interstage bleed,
+  ''' so the curves come back empty and the operating points undefined (NaN): no data to draw.
+  ''' </summary>
+  Private Function GetBleedPumpCurves(Instruction As RENVEVIAGraphInstruction_PumpvSystem) As List(Of List(Of PointF))
+
+    Dim BleedCurves As New List(Of List(Of PointF))
+    BleedCurves.Add(New List(Of PointF))
+    BleedCurves.Add(New List(Of PointF))
+    BleedCurves.Add(New List(Of PointF))
+
+    Dim OperatingPoints As New List(Of PointF)
+    OperatingPoints.Add(New PointF(Single.NaN, Single.NaN))
+    OperatingPoints.Add(New PointF(Single.NaN, Single.NaN))
+    BleedCurves.Add(OperatingPoints)
+
+    Return BleedCurves
+
+  End Function
 
 #End Region
 

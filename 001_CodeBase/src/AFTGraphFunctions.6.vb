@@ -18,7 +18,7 @@ Partial Module RENVEVIAGraphFunctions
         Dim dummy As Boolean = False
 
         Dim TransObjType As GlobalDeclarations.TransObjTypeEnum
-        Dim OutputParam As OutputParameter
+        Dim OutputParam As COutputParam
 
         ' Each transient type reads a different output-parameter table, so ParamInfo.ParameterID
         ' must be a valid index for the table that matches XTSObjType.

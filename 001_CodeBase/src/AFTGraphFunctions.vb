@@ -63,7 +63,7 @@ Partial Module RENVEVIAGraphFunctions
                 ' open.
                 For Each ScenarioIndex As Integer In InstructStandard.TimeStepRangeByScenario.Keys
                     CloseMSOutputFiles()
-                    TransOutFile.OpenFile(False, ScenarioIndex, False, False)
+                    TransOutFile.OpenFile(False, ScenarioIndex, False)
 
 
                     ' Scenario text goes into series names only when more than one scenario is
@@ -436,7 +436,7 @@ Partial Module RENVEVIAGraphFunctions
             End If
         Else
             If Instruction.GraphType = GraphTypeEnum.TransientXTS Then
-                Dim Param As OutputParameter
+                Dim Param As COutputParam
                 Dim ObjType As GlobalDeclarations.TransObjTypeEnum
                 Select Case XTSObjType
                     Case ComponentData.objtypesEnum.objtypePipeTransient

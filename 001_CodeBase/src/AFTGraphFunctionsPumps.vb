@@ -186,7 +186,7 @@ Partial Module RENVEVIAGraphFunctions
                         relationship = relationship & ", Pressure/Head =" & FormattedNumber(PumpWorkingDict(tag).DP, PumpWorkingDict(tag).DP, PumpWorkingDict(tag).DP, -1) & " " & .PressureUnits
                         .CurveExplanation.Append(vbCr & relationship)
                         If EnableBrownGarnerelFeatures And ShowCorrected Then
-                            Dim PipingRawDataSet As RawDataSet = Instruction.GetPumpStationData(tag).PumpStationPipingdP
+                            Dim PipingRawDataSet As CRawDataSet = Instruction.GetPumpStationData(tag).PumpStationPipingdP
                             Dim PumpStationPipingLoss As Single
                             ' The piping loss is read against per-pump mass flow. The text labels
                             ' it psid and scales it with FactorDPFromPSID before subtracting it.

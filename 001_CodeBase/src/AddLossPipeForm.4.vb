@@ -135,6 +135,23 @@ Partial Friend Class AddLossPipeForm
         If ScrollRow > 0 Then LocalGrid.TopRow = ScrollRow
     End Sub
 
+    ''' <summary>
+    ''' The valve type chosen in the combo expands that type's rows of the valve grid (value 0
+    ''' shows every type).
+    ''' </summary>
+    Private Sub CMB_ValveTypes_SelectedIndexChanged(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles CMB_ValveTypes.SelectedIndexChanged
+        If CMB_ValveTypes.SelectedIndex < 0 Then Exit Sub
+        ShowTypesFromCombo(GRD_AddLoss_Valves, CMB_ValveTypes.AFTListSelectedValue)
+    End Sub
+
+    ''' <summary>
+    ''' As CMB_ValveTypes_SelectedIndexChanged, for the other losses grid.
+    ''' </summary>
+    Private Sub CMB_OtherTypes_SelectedIndexChanged(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles CMB_OtherTypes.SelectedIndexChanged
+        If CMB_OtherTypes.SelectedIndex < 0 Then Exit Sub
+        ShowTypesFromCombo(GRD_AddLoss_Others, CMB_OtherTypes.AFTListSelectedValue)
+    End Sub
+
     Private Sub BTN_Cancel_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles BTN_Cancel.Click
         ' Set before Close so the caller can read it once the dialog has returned.
         Cancelled = True
@@ -157,6 +174,41 @@ Partial Friend Class AddLossPipeForm
             If Ans = MsgBoxResult.No Then Exit Sub
             ClearPreviousLists()
         End If
+    End Sub
+
+    ''' <summary>
+    ''' Clears all loss information: the counts and K values of every category grid, the area
+    ''' change and summary lists, the additional loss, and the category totals with their labels.
+    ''' </summary>
+    Private Sub ClearPreviousLists()
+        Dim Grid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
+        Dim Ndx As Integer
+
+        If EXE_Mode Then On Error Resume Next
+
+        For Each Grid In New C1.Win.C1FlexGrid.Classic.C1FlexGridClassic() {GRD_AddLoss_Bends, GRD_AddLoss_Valves, GRD_AddLoss_CheckValves, GRD_AddLoss_Orifices, GRD_AddLoss_EntranceExits, GRD_AddLoss_Others, GRD_AddLoss_Flanges}
+            If Grid.Rows > 1 Then
+                Grid.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpText, 1, 1, Grid.Rows - 1, 2) = ""
+            End If
+        Next Grid
+
+        LST_PipeLosses.BindStart()
+        LST_PipeLosses.BindEnd()
+        LST_Summary.BindStart()
+        LST_Summary.BindEnd()
+        TXT_AdditionalLoss.Text = ""
+
+        For Ndx = 0 To 7
+            mvarTotalCatK(Ndx) = 0
+            mvarCatCount(Ndx) = 0
+        Next Ndx
+
+        For Each TotalLabel As System.Windows.Forms.Label In New System.Windows.Forms.Label() {LBL_TotalK_Bends, LBL_TotalK_Valves, LBL_TotalK_CheckValves, LBL_TotalK_Orifices, LBL_TotalK_EntranceExits, LBL_TotalK_Others, LBL_TotalK_Flanges}
+            TotalLabel.Text = Format(0, "###0.00")
+        Next TotalLabel
+        LBL_TotalK_AreaChanges.Text = Format(0, "0.0#")
+        LBL_TotalLossFactor.Text = Format(0, "Fixed")
+
     End Sub
 
     Private Sub BTN_DeleteSummary_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles BTN_DeleteSummary.Click

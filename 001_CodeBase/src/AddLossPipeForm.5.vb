@@ -151,7 +151,7 @@ Partial Friend Class AddLossPipeForm
         Exit Sub
 ErrHand:
         ' This handler is only active when EXE_Mode is set. Otherwise errors pass to the caller.
-        HandleError()
+        HandleError("AddLoss_Grids_BeforeEdit", "AddLossPipeForm")
         Exit Sub
     End Sub
 
@@ -254,7 +254,7 @@ ErrHand:
         Exit Sub
 
 ErrHand:
-        HandleError()
+        HandleError("LoadDataIntoLists", "AddLossPipeForm")
         Exit Sub
     End Sub
 

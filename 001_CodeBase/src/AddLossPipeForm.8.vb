@@ -406,6 +406,44 @@ Partial Friend Class AddLossPipeForm
     ''' While LoadFlag is set, ticking a box does not refilter. Every data source box on a tab
     ''' refilters the same grid.
     ''' </summary>
+    ''' <summary>
+    ''' Ticking Show Favorites filters the category's grid again (FilterGrid reads the box).
+    ''' </summary>
+    Private Sub CHK_ShowFavorites_Bend_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CHK_ShowFavorites_Bend.CheckedChanged
+        If LoadFlag Then Exit Sub
+        FilterGrid(GRD_AddLoss_Bends)
+    End Sub
+
+    Private Sub CHK_ShowFavorites_CheckValve_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CHK_ShowFavorites_CheckValve.CheckedChanged
+        If LoadFlag Then Exit Sub
+        FilterGrid(GRD_AddLoss_CheckValves)
+    End Sub
+
+    Private Sub CHK_ShowFavorites_Entrance_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CHK_ShowFavorites_Entrance.CheckedChanged
+        If LoadFlag Then Exit Sub
+        FilterGrid(GRD_AddLoss_EntranceExits)
+    End Sub
+
+    Private Sub CHK_ShowFavorites_Flange_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CHK_ShowFavorites_Flange.CheckedChanged
+        If LoadFlag Then Exit Sub
+        FilterGrid(GRD_AddLoss_Flanges)
+    End Sub
+
+    Private Sub CHK_ShowFavorites_Orifice_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CHK_ShowFavorites_Orifice.CheckedChanged
+        If LoadFlag Then Exit Sub
+        FilterGrid(GRD_AddLoss_Orifices)
+    End Sub
+
+    Private Sub CHK_ShowFavorites_Other_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CHK_ShowFavorites_Other.CheckedChanged
+        If LoadFlag Then Exit Sub
+        FilterGrid(GRD_AddLoss_Others)
+    End Sub
+
+    Private Sub CHK_ShowFavorites_Valve_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CHK_ShowFavorites_Valve.CheckedChanged
+        If LoadFlag Then Exit Sub
+        FilterGrid(GRD_AddLoss_Valves)
+    End Sub
+
     Private Sub CHK_Bend_Darby3K_CheckStateChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) _
         Handles CHK_Bend_Darby3K.CheckStateChanged
 

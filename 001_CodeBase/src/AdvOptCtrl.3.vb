@@ -206,7 +206,7 @@ Partial Public Class AdvOptCtrl
             CHK_TextDebug.Checked = True
             ' OPTDEBUG is stored as the separator's list value plus 1, so 0 can mean no debug
             ' file. Subtracting 1 here gets back the list value; the save path adds it again.
-            CMB_DebugSeparator.SelectedIndex = CMB_DebugSeparator.AFTListGetIndex(NearLong(OptimizationData.DOTCtrlData(DOTCtrlEnum.DOTCtrlOPTDEBUG).ParamVal, True) - 1)
+            CMB_DebugSeparator.SelectedIndex = CMB_DebugSeparator.AFTListGetIndex(NearInteger(OptimizationData.DOTCtrlData(DOTCtrlEnum.DOTCtrlOPTDEBUG).ParamVal, True) - 1)
         Else
             CHK_TextDebug.Checked = False
         End If

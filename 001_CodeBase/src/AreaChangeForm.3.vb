@@ -12,6 +12,16 @@ Partial Friend Class AreaChangeForm
     Private Const UPSTREAM_PIPE As Integer = 1
     Private Const DOWNSTREAM_PIPE As Integer = 2
 
+    ' DataOnCloseOK's answer when a check failed (it is -1 when all pass).
+    Private Enum JCT_OK
+        JctCheckError = 0
+    End Enum
+
+    ' ParameterData.ElevationSpecified: the last elevation entered is offered as the default.
+    Private Enum YesNoCust
+        YNC_Yes = 2
+    End Enum
+
     ' Area change geometry (JAreaChange.ACType), the Tag values of the OPT_Type buttons.
     Private Enum AreaChangeTypeEnum
         actypeConical = 0

@@ -127,6 +127,67 @@ Partial Friend Class BranchForm
     ''' True throughout so the CustomList and SameAs change handlers return at once while the
     ''' controls are refilled.
     ''' </summary>
+    ''' <summary>
+    ''' Copies data from another branch (or from this branch's parent) through PipeSameAsForm.
+    ''' JctObj(0) is the exchange buffer: the form's current entries go there first, the dialog
+    ''' copies the chosen data into it, and OK brings it back into FormJctObj and onto the form.
+    ''' In a global edit (index 0) the buffer holds the global data and is kept.
+    ''' </summary>
+    Private Sub CopyOtherJct(ByRef OtherJctIndex As Integer, ByRef OtherJctTag As Integer, ByRef CopyParentData As Boolean)
+        Dim SameAsForm As PipeSameAsForm
+
+        If EXE_Mode Then On Error Resume Next
+
+        If OtherJctIndex = 0 Then Exit Sub
+        If CopyParentData = True And CurrentJctIndex = 0 Then Exit Sub
+
+        If CurrentJctIndex > 0 Or JctObj(0) Is Nothing Then
+            JctObj(0) = Nothing
+            JctObj(0) = New CJctCommon
+            JctObj(0).InitializeJctType(FormJctObj.JctType)
+        End If
+
+        ' The entries made so far are kept by copying them into the buffer first.
+        Call Transfer_Branch_Data()
+        JctObj(0).CopyMeFrom(FormJctObj, 5)
+
+        SameAsForm = New PipeSameAsForm
+        With SameAsForm
+            .OtherObjTag = OtherJctTag
+            .OtherObjIndex = OtherJctIndex
+            If CopyParentData = True Then
+                .OtherJctType = FormJctObj.JctType
+                .ShowJctSameAsParent(Me)
+            Else
+                .ShowJctSameAs(Me)
+            End If
+            If .Cancelled = True Then
+                If CurrentJctIndex > 0 Then JctObj(0) = Nothing
+                SameAsForm = Nothing
+                Exit Sub
+            End If
+        End With
+        SameAsForm = Nothing
+
+        FormJctObj.CopyMeFrom(JctObj(0), 5)
+        LoadFlag = True
+        Call Load_BranchData()
+        LoadFlag = False
+        If CurrentJctIndex > 0 Then JctObj(0) = Nothing
+        If HighlightOn = True Then Call ToggleHighlightTwice()
+
+    End Sub
+
+    ''' <summary>
+    ''' Starts a fresh working branch (junction type 1) for the form; the previous one is dropped.
+    ''' </summary>
+    Private Sub SetFormObj()
+        FormJctObj = Nothing
+        FormJctObj = New CJctCommon
+        FormJctObj.ThisIsATempObj = True
+        FormJctObj.InitializeJctType(1)
+    End Sub
+
     Private Sub LoadDataFromCustomObj(ByRef CustomIndex As Integer)
 
         Dim I As Integer
@@ -161,6 +222,30 @@ Partial Friend Class BranchForm
     ''' nothing was committed and the dialog should stay open. Only normal usage runs the cancel
     ''' check and the steady/transient consistency check.
     ''' </summary>
+    ''' <summary>
+    ''' Checks the entries before the data is taken: the junction number, the initial pressure and
+    ''' temperature and the design factor (above zero). Any failing check leaves the dialog open.
+    ''' </summary>
+    Private Function DataOnCloseOK() As Integer
+        Dim CheckFlag As Boolean
+
+        If EXE_Mode Then On Error Resume Next
+        DataOnCloseOK = -1
+
+        CloseFormFlag = True
+        CheckFlag = False
+        If CurrentJctIndex > 0 Then
+            If Len(TXT_JctNumber.Text) = 0 Then TXT_JctNumber.Text = ToSTR(JctObj(CurrentJctIndex).Number) Else Call ChkJctNum(Me, CheckFlag)
+        End If
+        Call CheckSpecWinPressure(TXT_InitialPressure, CMB_InitialPressureUnits, "Initial pressure", CheckFlag, OPT_InitialPressure_Pressure.Checked)
+        Call CheckSpecWinTemperature(TXT_InitialTemperature, CMB_InitialTemperatureUnits, CheckFlag)
+        Call CheckParameterMagnitude(TXT_DesignFactorJct, "Design Factor", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, CheckFlag, False)
+
+        If Not CloseFormFlag Then CheckFlag = True
+        If CheckFlag = True Then DataOnCloseOK = 0
+
+    End Function
+
     Private Function UnloadJctData() As Boolean
 
         Dim ErrMsg As String

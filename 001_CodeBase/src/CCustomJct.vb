@@ -118,7 +118,7 @@ Friend Class CCustomJct
         ElseIf JctType = JunctionTypeEnum.HEAT_EXCH Then
             ' Heat Exchanger
             mvarInternalType = New CJctHeatExch
-        ElseIf JctType = JctTypeEnum.ManualControlValve Then
+        ElseIf JctType = JunctionTypeEnum.ManualControlValve Then
             ' Manaual Control Valve
         ElseIf JctType = JunctionTypeEnum.ORIFICE Then
             ' Orifice
@@ -147,16 +147,16 @@ Friend Class CCustomJct
         ElseIf JctType = JunctionTypeEnum.THREE_WAY_VALVE Then
             ' Three Way Valve
             mvarInternalType = New CJctThreeWayValve
-        ElseIf JctType = JctTypeEnum.Transition Then
+        ElseIf JctType = JunctionTypeEnum.Transition Then
         ElseIf JctType = JunctionTypeEnum.VALVE Then
             ' Valve
             mvarInternalType = New CJctValve
         ElseIf JctType = JunctionTypeEnum.VENTURI Then
             ' Venturi
             mvarInternalType = New CJctVenturi
-        ElseIf JctType = JctTypeEnum.Welds Then
-        ElseIf JctType = JctTypeEnum.NodeBreaker Then
-        ElseIf JctType = JctTypeEnum.Stack Then
+        ElseIf JctType = JunctionTypeEnum.Welds Then
+        ElseIf JctType = JunctionTypeEnum.NodeBreaker Then
+        ElseIf JctType = JunctionTypeEnum.Stack Then
         End If
         ' Now call the rese of the initialization
         Dim tmpInt1 As Integer

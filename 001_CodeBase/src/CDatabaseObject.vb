@@ -88,6 +88,10 @@ Friend Class CDatabaseObject
 		dbsourcetypeExternal = 5
 		dbsourcetypeKBase = 6 'any knowledge base databases that have been downloaded
 		dbsourcetypeRENVEVIAPipeMat = 7 'the program's own pipe material library (read-only)
+		'Other names the code gives these types
+		dbsourcetypeFile = dbsourcetypeInternal 'the program's own database file
+		dbsourcetypeUser = dbsourcetypeLocalUser
+		dbsourcetypeNetworkCustomer = dbsourcetypeNetworkUser 'the last of the network sources
 	End Enum
 	
 	''' <summary>
@@ -111,6 +115,17 @@ Friend Class CDatabaseObject
 		dbcategoryKBaseCostData = 4
 		dbcategoryEnergyCost = 5
 		dbcategoryLast = 5
+		'Other names the code gives these categories
+		dbcategoryMeansCost = dbcategoryMeansCostData
+		dbcategoryKBaseCost = dbcategoryKBaseCostData
+	End Enum
+	
+	''' <summary>
+	''' The CostType key of a cost database file's [GENERAL] section.
+	''' </summary>
+	Public Enum costtypeEnum
+		costtypeMonetary = 10
+		costtypeNonMonetary = 12
 	End Enum
 	
 	''' <summary>

@@ -123,14 +123,14 @@ Friend Class CDesignAlertItem
                                     ' the Pres2 limits. Equal gauge limits at different
                                     ' heights therefore give different absolute values.
                                     srcpres = GetPAmbientAt(GlobalMod.PressureAmbientLocationEnum.UseElevation, 0, 0, JctObj(ObjIndexArray(iCtr)).JctElevation(1))
-                                    ConvParameterValue = ConvertPressure(Value, Units, , srcpres)
+                                    ConvParameterValue = ConvertPressure(Value, Units, "psia", srcpres)
                                 Else
                                     ConvParameterValue = ConvertPressure(Value, Units, "psia")
                                 End If
                             Case COMPDATA.JctOutputParamsEnum.Pres2MaxIndex, COMPDATA.JctOutputParamsEnum.Pres2MinIndex
                                 If (IsGagePress(Units)) Then
                                     srcpres = GetPAmbientAt(GlobalMod.PressureAmbientLocationEnum.UseElevation, 0, 0, JctObj(ObjIndexArray(iCtr)).JctElevation(2))
-                                    ConvParameterValue = ConvertPressure(Value, Units, , srcpres)
+                                    ConvParameterValue = ConvertPressure(Value, Units, "psia", srcpres)
                                 Else
                                     ConvParameterValue = ConvertPressure(Value, Units, "psia")
                                 End If
@@ -187,14 +187,14 @@ Friend Class CDesignAlertItem
                             Case COMPDATA.PumpSumOutputParams_Enum.PresSuctionMinIndex, COMPDATA.PumpSumOutputParams_Enum.PresSuctionMaxIndex
                                 If (IsGagePress(Units)) Then
                                     srcpres = GetPAmbientAt(GlobalMod.PressureAmbientLocationEnum.UseElevation, 0, 0, JctObj(ObjIndexArray(iCtr)).JctElevation(1))
-                                    ConvParameterValue = ConvertPressure(Value, Units, , srcpres)
+                                    ConvParameterValue = ConvertPressure(Value, Units, "psia", srcpres)
                                 Else
                                     ConvParameterValue = ConvertPressure(Value, Units, "psia")
                                 End If
                             Case COMPDATA.PumpSumOutputParams_Enum.PresDischargeMinIndex, COMPDATA.PumpSumOutputParams_Enum.PresDischargeMaxIndex
                                 If (IsGagePress(Units)) Then
                                     srcpres = GetPAmbientAt(GlobalMod.PressureAmbientLocationEnum.UseElevation, 0, 0, JctObj(ObjIndexArray(iCtr)).JctElevation(2))
-                                    ConvParameterValue = ConvertPressure(Value, Units, , srcpres)
+                                    ConvParameterValue = ConvertPressure(Value, Units, "psia", srcpres)
                                 Else
                                     ConvParameterValue = ConvertPressure(Value, Units, "psia")
                                 End If
@@ -221,14 +221,14 @@ Friend Class CDesignAlertItem
                             Case COMPDATA.ValveSumOutputParams_Enum.presupstreamminindex, COMPDATA.ValveSumOutputParams_Enum.PresUPStreamMaxIndex
                                 If (IsGagePress(Units)) Then
                                     srcpres = GetPAmbientAt(GlobalMod.PressureAmbientLocationEnum.UseElevation, 0, 0, JctObj(ObjIndexArray(iCtr)).JctElevation(1))
-                                    ConvParameterValue = ConvertPressure(Value, Units, , srcpres)
+                                    ConvParameterValue = ConvertPressure(Value, Units, "psia", srcpres)
                                 Else
                                     ConvParameterValue = ConvertPressure(Value, Units, "psia")
                                 End If
                             Case COMPDATA.ValveSumOutputParams_Enum.PresDNstreamMinIndex, COMPDATA.ValveSumOutputParams_Enum.PresDNStreamMAxIndex
                                 If (IsGagePress(Units)) Then
                                     srcpres = GetPAmbientAt(GlobalMod.PressureAmbientLocationEnum.UseElevation, 0, 0, JctObj(ObjIndexArray(iCtr)).JctElevation(2))
-                                    ConvParameterValue = ConvertPressure(Value, Units, , srcpres)
+                                    ConvParameterValue = ConvertPressure(Value, Units, "psia", srcpres)
                                 Else
                                     ConvParameterValue = ConvertPressure(Value, Units, "psia")
                                 End If

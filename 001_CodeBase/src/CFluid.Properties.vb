@@ -540,4 +540,68 @@ Partial Public Class CFluid
     End Select
   End Function
 
+  '=========================================================================
+  '  Copying
+  '=========================================================================
+
+  ''' <summary>
+  ''' Copies the whole fluid: the record CopyMeFromFluidData(OtherFluidObj) copies, and the curve
+  ''' fits, tables and constants of the user's fluid. CopyRawData also copies the data the curves
+  ''' were fitted to, and CopyNSLScaleData the slurry scale data.
+  ''' </summary>
+  Public Sub CopyMeFromFluidData(ByVal OtherFluidObj As CFluid, ByVal CopyRawData As Boolean, ByVal CopyNSLScaleData As Boolean)
+    CopyMeFromFluidData(OtherFluidObj)
+    With OtherFluidObj
+      FluidType = .FluidType
+      TemperatureUnits = .TemperatureUnits
+      MaxTemp = .MaxTemp
+      MinTemp = .MinTemp
+      IndependentVariableType = .IndependentVariableType
+      FluidReadOnly = .FluidReadOnly
+      FileName = .FileName
+      MolecularWeight = .MolecularWeight
+      Z = .Z
+      PC = .PC
+      PcUnits = .PcUnits
+      TC = .TC
+      TcUnits = .TcUnits
+      AcentricFactor = .AcentricFactor
+      RefTemp = .RefTemp
+      RefEnthalpy = .RefEnthalpy
+      RefEnthalpyUnits = .RefEnthalpyUnits
+      Pressure_EnthalpyUnits = .Pressure_EnthalpyUnits
+      Pressure_DensityUnits = .Pressure_DensityUnits
+      NumSolidsAdded = .NumSolidsAdded
+      mvarPropertyUnits = CType(.mvarPropertyUnits.Clone(), String())
+      mvarCurveFitType = CType(.mvarCurveFitType.Clone(), Integer())
+      mvarNumCurveFitConsts = CType(.mvarNumCurveFitConsts.Clone(), Integer())
+      mvarEquation = CType(.mvarEquation.Clone(), String())
+      mvarCurveFitConstant = New Dictionary(Of Integer, Single())
+      For Each Entry As KeyValuePair(Of Integer, Single()) In .mvarCurveFitConstant
+        mvarCurveFitConstant.Add(Entry.Key, CType(Entry.Value.Clone(), Single()))
+      Next
+      mvarNumPressure_EnthalpyCurves = .mvarNumPressure_EnthalpyCurves
+      mvarNumPressure_DensityCurves = .mvarNumPressure_DensityCurves
+      If .mvarEnthalpyTablePressurePoint IsNot Nothing Then mvarEnthalpyTablePressurePoint = CType(.mvarEnthalpyTablePressurePoint.Clone(), Single())
+      If .mvarDensityTablePressurePoint IsNot Nothing Then mvarDensityTablePressurePoint = CType(.mvarDensityTablePressurePoint.Clone(), Single())
+      If CopyRawData Then
+        If .mvarRawDataSet Is Nothing Then DestroyRawDataSet() Else CreateRawDataSet(.mvarRawDataSet)
+      End If
+      If CopyNSLScaleData Then
+        NSLScaleDataUsed = .NSLScaleDataUsed
+        NSLScaleMaterial = .NSLScaleMaterial
+        NSLScaleSize = .NSLScaleSize
+        NSLScaleMaterialType = .NSLScaleMaterialType
+        NSLScaleID = .NSLScaleID
+        NSLScaleIDUnits = .NSLScaleIDUnits
+        If .NSLScaleData Is Nothing Then
+          NSLScaleData = Nothing
+        Else
+          NSLScaleData = New CRawDataSet
+          NSLScaleData.CopyMeFrom(.NSLScaleData)
+        End If
+      End If
+    End With
+  End Sub
+
 End Class

@@ -13,6 +13,16 @@ Imports CodeBase.CGroup
 ''' </summary>
 Friend Class CGroupManager
 
+    ' The goal seek's goal kinds on groups (CgscGoal.ObjectType below that of a pipe), whose
+    ' ObjectIndex1 is the group's number.
+    Private NotInheritable Class GSCGoalsClass
+        Public Enum goaltypeEnum
+            grouparea_income = Optimization.ObjectTypeEnum.ObjectTypeGroup
+            grouparea_expense = Optimization.ObjectTypeEnum.ObjectTypeGrouping
+        End Enum
+    End Class
+
+
     Dim mvarNumGroups As Integer 'local copy
     Dim mvarGroup() As CGroup 'local copy
     Dim mvarNumRecursiveSteps As Integer
@@ -367,7 +377,7 @@ kNextGroup:
             .ClearSelected()
             If WorkingGroup > 0 Then
                 For J = 1 To mvarGroup(WorkingGroup).NumSubGroups
-                    .AFTListSetCheckedItem(mvarGroup(WorkingGroup).SubGroupName(J).ToString()) 'sets the selected objects true for objects connected to this one
+                    .AFTListSetCheckedItem(mvarGroup(WorkingGroup).SubGroupName(J).ToString(), True) 'sets the selected objects true for objects connected to this one
                 Next J
             End If
 

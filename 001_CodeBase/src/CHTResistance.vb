@@ -78,9 +78,10 @@ ErrorHandler:
     End Function
 
     ''' <summary>
-    ''' This defaults to the solver copy. Any other enum value returns 0.
+    ''' The class's default property, so a layer indexed by the copy (HTResistance(3)(diaSolver))
+    ''' gives its thickness. Any other enum value returns 0.
     ''' </summary>
-    Public ReadOnly Property [ThicknessFeet](Optional ByVal diaChangeType As diaChangeEnum = diaChangeEnum.diaSolver) As Single
+    Default Public ReadOnly Property [ThicknessFeet](ByVal diaChangeType As diaChangeEnum) As Single
         Get
             Dim thicknessfeettemp As Single
 

@@ -5,6 +5,13 @@ Friend Class CInsulation
 	'Represents an insulation .
 	
 	Private mvarName As String 'local copy
+	
+	' The insulation section of a database file; its heading is looked up through the first
+	' database object, as for the other custom data.
+	Private Const SectionHeading As Integer = CDatabaseObject.dbFieldTypes.dbFieldInsulation
+	Private Enum DBNameEnum
+		DBNameInsulation = 1
+	End Enum
 	Public DBSourceNum As Integer
 	Public Duplicate As Boolean
 	Public InsulationReadOnly As Boolean
@@ -213,7 +220,7 @@ Friend Class CInsulation
 		End If
 		DataString = DataString & "," & CDecimalWrite(STR(mvarNumRawDataSets))
 		If mvarNumRawDataSets > 0 Then
-			DataString = DataString & "," & mvarRawDataSet.BuildDataSetData(bySet:=True)
+			DataString = DataString & "," & mvarRawDataSet.BuildDataSetData(AddRefKeyInfo:=False)
 		End If
 		
 		BuildData = DataString
@@ -401,7 +408,7 @@ Friend Class CInsulation
 			mvarNumRawDataSets = NumTypes
 			mvarRawDataSet = Nothing
 			mvarRawDataSet = New CRawDataSet
-			mvarRawDataSet.ParseDataSetData(DataString, IPos, bySet:=True)
+			mvarRawDataSet.ParseDataSetData(DataString, IPos, ReadRefKeyInfo:=False)
 		Else
 			mvarNumRawDataSets = 0
 			mvarRawDataSet = Nothing

@@ -3,6 +3,52 @@ Option Explicit On
 
 Partial Friend Class CJctCommon
 
+    ' The choices of the global edit grid's combo cells (GetGEJctGridComboListEnum) as
+    ' CopyCommonData reads them: "Replace All" copies the whole setting, "Replace" the initial
+    ' value only where the junction has none, "Add" and "Remove" set or clear the parts the
+    ' source has; a cell with no choice (-1) leaves the design alerts as they are.
+    Private Const jctShowOnWorkspaceNumber As Integer = geJctGridComboListEnum.geJctGridComboReplaceAll
+    Private Const jctShowOnWorkspaceBoth As Integer = geJctGridComboListEnum.geJctGridComboAdd
+    Private Const jctShowOnWorkspaceNeither As Integer = geJctGridComboListEnum.geJctGridComboRemove
+    Private Const jctInitialPressureComputeElevation As Integer = geJctGridComboListEnum.geJctGridComboReplaceAll
+    Private Const jctInitialPressureOnlyIfZero As Integer = geJctGridComboListEnum.geJctGridComboReplace
+    Private Const jctInitialTemperatureComputeUsingHeatExchange As Integer = geJctGridComboListEnum.geJctGridComboReplaceAll
+    Private Const jctInitialTemperatureOnlyIfZero As Integer = geJctGridComboListEnum.geJctGridComboReplace
+    Private Const jctNotesReplaceExisting As Integer = geJctGridComboListEnum.geJctGridComboReplace
+    Private Const jctNotesAppendToExisting As Integer = geJctGridComboListEnum.geJctGridComboAdd
+    Private Const jctDesignAlertsReplaceExisting As Integer = geJctGridComboListEnum.geJctGridComboReplace
+    Private Const jctDesignAlertsAppendToExisting As Integer = geJctGridComboListEnum.geJctGridComboAdd
+    Private Const jctDesignAlertsLeaveExisting As Integer = -1
+    Private Const jctDesignAlertsDeleteExisting As Integer = geJctGridComboListEnum.geJctGridComboRemove
+    Private Const jctCostDBReplaceExisting As Integer = geJctGridComboListEnum.geJctGridComboReplace
+    Private Const jctCostDBAppendToExisting As Integer = geJctGridComboListEnum.geJctGridComboAdd
+    Private Const jctCostDBDeleteExisting As Integer = geJctGridComboListEnum.geJctGridComboRemove
+
+    ' Choices of the junction's transient output to the output file (TransientOutput).
+    Private Enum TransientOutTypeEnum
+        None = 0
+    End Enum
+
+    ''' <summary>
+    ''' True for the junction types whose object keeps transient output for the output file
+    ''' (NumTransientOutput): every type this program models but the heat exchanger and the
+    ''' separator.
+    ''' </summary>
+    Private Function JctSupportsTransientDataInOutfile() As Boolean
+        Select Case JctType
+            Case JunctionTypeEnum.BRANCH, JunctionTypeEnum.TANK, JunctionTypeEnum.FLOW_KNOWN, JunctionTypeEnum.PRESSURE_KNOWN,
+                 JunctionTypeEnum.AREA_CHANGE, JunctionTypeEnum.ELBOW, JunctionTypeEnum.TEE_AND_WYE, JunctionTypeEnum.VALVE,
+                 JunctionTypeEnum.CONTROL_VALVE, JunctionTypeEnum.CHECK_VALVE, JunctionTypeEnum.DEAD_END, JunctionTypeEnum.ORIFICE,
+                 JunctionTypeEnum.VENTURI, JunctionTypeEnum.SCREEN_LOSS, JunctionTypeEnum.SPRAY, JunctionTypeEnum.PUMP,
+                 JunctionTypeEnum.GENCOMP, JunctionTypeEnum.RELIEF_VALVE, JunctionTypeEnum.THREE_WAY_VALVE
+                Return True
+            Case Else
+                Return False
+        End Select
+    End Function
+
+
+
     ''' <summary>
     ''' Makes the junction one of type LocalJctType: creates that type's object when it has none
     ''' yet and sets the junction up as that type through SetInteralToJctType.
@@ -461,6 +507,51 @@ Partial Friend Class CJctCommon
 
         NumPopUpLines = k
         FillPopUp = PopUpText
+    End Function
+
+    ''' <summary>
+    ''' Value of data field AppNumber (1 = first comma-separated field) of the junction's data
+    ''' string, as the scenario comparison lists it, for a junction of type LocalJctType (the type
+    ''' the list of fields was made for; another type gives ""). A field past the end gives "".
+    ''' ParameterIndex is not used for junctions (-1).
+    ''' </summary>
+    Public Function GetMDParameterValue(ByVal AppNumber As Integer, ByVal LocalJctType As Integer, ByVal ParameterIndex As Integer) As Object
+        Dim Fields() As String
+
+        If LocalJctType <> JctType Then Return ""
+        Fields = Strings.Split(BuildData(), ",")
+        If AppNumber < 1 Or AppNumber > Fields.Length Then Return ""
+        Return Fields(AppNumber - 1)
+    End Function
+
+    ''' <summary>
+    ''' Removes every cost item of the junction (AddCost adds them again from the cost
+    ''' databases).
+    ''' </summary>
+    Public Sub RemoveAllCostItems()
+        mvarNumCostItems = 0
+        ReDim mvarCostItem(0)
+    End Sub
+
+    ''' <summary>
+    ''' The density (lbm/ft3) of the gas of pipe PipeIndex at static pressure Pressure (psia) and
+    ''' temperature Temperature (deg. R), by the real gas law with gas constant Rg (ft lbf/lbm/R)
+    ''' and compressibility Z. 0 when any of Rg, Z or the temperature is not positive.
+    ''' </summary>
+    Private Function rho(ByVal PipeIndex As Integer, ByVal Pressure As Double, ByVal Temperature As Double, ByVal Rg As Double, ByVal Z As Double) As Double
+        If Rg <= 0 Or Z <= 0 Or Temperature <= 0 Then Return 0
+        Return Pressure * 144.0# / (Z * Rg * Temperature)
+    End Function
+
+    ''' <summary>
+    ''' The isentropic mass flow function m (T0)^0.5 / (A P0) at Mach number Mach of a gas of
+    ''' specific heat ratio Gamma, compressibility Z and gas constant Rg (ft lbf/lbm/R):
+    ''' Mach (Gamma gc / (Z Rg))^0.5 (1 + (Gamma - 1) / 2 Mach^2)^(-(Gamma + 1) / (2 (Gamma - 1))).
+    ''' </summary>
+    Private Function MachFunction(ByVal Mach As Double, ByVal Gamma As Double, ByVal Z As Double, ByVal Rg As Double) As Double
+        Const gc As Double = 32.174
+        If Gamma <= 1 Or Z <= 0 Or Rg <= 0 Then Return 0
+        Return Mach * Math.Sqrt(Gamma * gc / (Z * Rg)) * (1 + (Gamma - 1) / 2 * Mach ^ 2) ^ (-(Gamma + 1) / (2 * (Gamma - 1)))
     End Function
 
 End Class

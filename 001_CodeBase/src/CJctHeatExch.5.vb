@@ -120,7 +120,7 @@ Partial Class CJctHeatExch
             Or (OrigFileAppNum = appNumbers.appNumberMercury And ConvertFromVer <= 4) _
             Or (OrigFileAppNum = appNumbers.appNumberTitan And ConvertFromVer <= 4) Then
 
-                PIPEMod.ConvertOldRENVEVIAMaterial(TubeMaterial, TubeSize, TubeType)
+                PIPEMod.ConvertOldAFTMaterial(TubeMaterial, TubeSize, TubeType)
             End If
 
             'rather pack and unpack from string, just read material names directly

@@ -365,7 +365,7 @@ Partial Friend Class CJctHeatExch
 		TOldLoadFlag = LoadFlag
 		LoadFlag = True
 		
-		If OtherJct.JctType = jcttypes.jctHeatExchanger Then
+		If OtherJct.JctType = JunctionTypeEnum.HEAT_EXCH Then
 		
 			Dim cls As CJctHeatExch = OtherJct.JHeatExch
 			'.. Copy Heat Exchanger Additional Data

@@ -732,6 +732,147 @@ Partial Friend Class CJctPump
 
     End Function
 
+    ''' <summary>
+    ''' Works out the best efficiency point of configuration ConfigIndex: the flow of highest
+    ''' efficiency on its polynomial efficiency curve between MinFlow and MaxFlow (MaxFlow 0 or
+    ''' less: the end of the curve, MaxGraphX). A Density of -1 (not known) always recomputes it;
+    ''' a known one recomputes it only when it differs from the density of the last calculation.
+    ''' For the current configuration the pump's BEP flow, head and maximum efficiency follow.
+    ''' </summary>
+    Public Sub UpdateBEP(ByVal ConfigIndex As Integer, ByVal MinFlow As Single, ByVal Density As Single, ByVal MaxFlow As Single)
+        Const NumSteps As Integer = 1000
+        Dim Flow As Double
+        Dim Eff As Double
+        Dim BestFlow As Double
+        Dim BestEff As Double
+        Dim i As Integer
+        Dim j As Integer
+
+        If ConfigIndex < 1 Or ConfigIndex > mvarNumConfigs Then Exit Sub
+
+        With mvarPumpConfig(ConfigIndex)
+            If Density < 0 Or Density <> .LastBEPDensity Or .BEPCalc <= 0 Then
+                .BEPCalc = 0
+                If MaxFlow <= 0 Then MaxFlow = .MaxGraphX
+                If MinFlow < 0 Then MinFlow = 0
+                If .EfficiencyDataExists And .EffCurveFitType = 1 And .NumEffCurveFitConsts > 0 And MaxFlow > MinFlow Then
+                    BestEff = Double.MinValue
+                    For i = 0 To NumSteps
+                        Flow = MinFlow + (MaxFlow - MinFlow) * i / NumSteps
+                        Eff = 0
+                        For j = 0 To .NumEffCurveFitConsts - 1
+                            Eff = Eff + .EffCurveFitConstant(j) * Flow ^ j
+                        Next j
+                        If Eff > BestEff Then
+                            BestEff = Eff
+                            BestFlow = Flow
+                        End If
+                    Next i
+                    .BEPCalc = CSng(BestFlow)
+                End If
+                .LastBEPDensity = Density
+            End If
+
+            If ConfigIndex = CurrentConfig Then
+                mvarBEP_Flow = .BEPCalc
+                mvarMaxEfficiency = 0
+                mvarBEP_DH = 0
+                If .BEPCalc > 0 Then
+                    Flow = .BEPCalc
+                    For j = 0 To .NumEffCurveFitConsts - 1
+                        mvarMaxEfficiency = mvarMaxEfficiency + .EffCurveFitConstant(j) * Flow ^ j
+                    Next j
+                    If Density > 0 Then
+                        mvarBEP_DH = CalcHeadRise(ConfigIndex, Flow, Density)
+                    Else
+                        mvarBEP_DH = CalcHeadRise(ConfigIndex, Flow)
+                    End If
+                End If
+            End If
+        End With
+    End Sub
+
+    ''' <summary>
+    ''' Sets the solver's speed and impeller values from the pump's input: speed as a fraction of
+    ''' the curve's speed, impeller ratio or size by the impeller variation type. With ResetAll
+    ''' False, values already set (by the goal seek or the optimizer) are kept.
+    ''' </summary>
+    Public Sub InitializeSolverVariables(ByVal ResetAll As Boolean)
+        If ResetAll Or SpeedSolver <= 0 Then
+            SpeedSolver = GetSpeedRatio()
+            LastSpeed = SpeedSolver
+        End If
+        If ResetAll Or ImpellerRatioSolver <= 0 Then
+            If ImpellerVariationType = 1 Then
+                ImpellerRatioSolver = ImpellerRatio
+            Else
+                ImpellerRatioSolver = 0
+            End If
+        End If
+        If ResetAll Or ImpellerSizeSolver <= 0 Then
+            If ImpellerVariationType = 2 Then
+                ImpellerSizeSolver = ImpellerSize
+            Else
+                ImpellerSizeSolver = 0
+            End If
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' The power (Btu/s) one pump takes at mass flow Flowrate (lbm/s) on configuration
+    ''' LocalConfig at the curve's speed, from the solver copies of the curves: the rise of the
+    ''' head curve (feet of fluid, or psid for a pressure curve) times the flow, over the
+    ''' efficiency of the efficiency curve (a percent when above 1; the nominal efficiency when
+    ''' there is no curve). IncludeDriveLosses also takes the motor's and the drive's efficiency
+    ''' into account.
+    ''' </summary>
+    Public Function CalcPowerSolverUnits(ByVal LocalConfig As Integer, ByVal Flowrate As Double, ByVal IncludeDriveLosses As Boolean) As Double
+        Dim Density As Double
+        Dim CurveFlow As Double
+        Dim Rise As Double
+        Dim Eff As Double
+        Dim Power As Double
+        Dim DriveEff As Double
+        Dim i As Integer
+
+        If LocalConfig < 1 Or LocalConfig > mvarNumConfigs Then Return 0
+        Density = getDensity(0)
+        If Density <= 0 Then Return 0
+
+        ' Flow type 0 curves are in volumetric flow (ft3/s), the others in mass flow.
+        If FlowType = 0 Then CurveFlow = Flowrate / Density Else CurveFlow = Flowrate
+
+        With mvarPumpConfig(LocalConfig)
+            For i = 0 To .NumCurveFitConsts - 1
+                Rise = Rise + .CurveFitConstantSolver(i) * CurveFlow ^ i
+            Next i
+            If .EfficiencyDataExists And .NumEffCurveFitConsts > 0 Then
+                For i = 0 To .NumEffCurveFitConsts - 1
+                    Eff = Eff + .EffCurveFitConstantSolver(i) * CurveFlow ^ i
+                Next i
+                If Eff > 1 Then Eff = Eff / 100.0#
+            End If
+        End With
+        If Eff <= 0 Then Eff = mvarNominalEfficiencyDecimal
+        If Eff <= 0 Then Eff = 1
+
+        ' ft*lbf/s: mass flow times head, or volumetric flow times the pressure rise in lbf/ft2.
+        If PressureType = 1 Then
+            Power = (Flowrate / Density) * Rise * 144.0#
+        Else
+            Power = Flowrate * Rise
+        End If
+        Power = Power / Eff / 778.169
+
+        If IncludeDriveLosses And Power > 0 Then
+            DriveEff = CalcMotorEfficiency(Power)
+            If DriveEff > 0 And DriveEff <= 1 Then Power = Power / DriveEff
+            DriveEff = CalcVFDEfficiency(Power)
+            If DriveEff > 0 And DriveEff <= 1 Then Power = Power / DriveEff
+        End If
+        Return Power
+    End Function
+
     Private Function CalcMotorEfficiency(ByRef PowerBtuPerSec As Double) As Double
         Dim MotorEfficiencyValue As Double
         Dim PowerArgument As Single

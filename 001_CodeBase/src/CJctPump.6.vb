@@ -1,5 +1,22 @@
 Partial Friend Class CJctPump
 
+    ' The complexity level (GlobalMod.ComplexityLevel) from which the engineering lists are
+    ' shortened.
+    Private Enum eComplexity
+        cpxEngineer = ComplexityLevels.COMPLEXITY_GOLD
+    End Enum
+
+    ' Errors trapped in the pump's routines: reported with the module's HandleError when
+    ' ShowMessage is set, only written to the log otherwise.
+    Private Sub HandleError(ByVal ShowMessage As Boolean, ByVal ProcName As String, Optional ByVal ClassName As String = "CJctPump")
+        If ShowMessage Then
+            COMMON.HandleError(ProcName, ClassName)
+        Else
+            CommonFiles.WriteLog()
+        End If
+    End Sub
+
+
 	' Master-default parameter numbers of the compressor and fan data.
 	Private Enum eModeDia
 	    cpSpecCond = 101

@@ -934,10 +934,16 @@ Partial Friend Class CJctPump
 		
 	End Function
 	Public Function GetSpeedRatio() As Single
-		
+		' Speed is held as a fraction of the curve's speed (0.85 shows as 85%); unset (0 or
+		' less) runs at the curve's speed.
+		If Speed > 0 Then
+			GetSpeedRatio = Speed
+		Else
+			GetSpeedRatio = 1
+		End If
 	End Function
 	
 	Public Function GetImpellerDiameterRatio() As Single
-		
+		GetImpellerDiameterRatio = GetImpellerRatio(CurrentConfig)
 	End Function
 End Class

@@ -371,7 +371,7 @@ Partial Friend Class CJctReliefValve
 
             ' Stored in a member, then passed to both forms of the # Constraints row as its
             ' combo list.
-            geJctConstraintsComboText = CommonStrings.GetGEJctGridComboListText()
+            geJctConstraintsComboText = CommonStrings.GetGEJctGridComboListText(0)
 
             ' Only a single constraint has its name appended. mvarConstraintName is read at
             ' index 1, so names start at 1 here.

@@ -15,6 +15,17 @@ Partial Class CJctReliefValve
         losstypeCvTable = 5
         losstypeKv_Coeff = 7
         losstypeKvTable = 8
+        ' The same loss types as the property check names them: Cv and Kv with Xt, the loss
+        ' coefficient, the curve (3, with its reference density) and the XY data (4), the
+        ' variable tables (5, 6 and 8).
+        ValveLossCvKv = 0
+        ValveLossLossCoeff = 1
+        ValveLossCDASet = 3
+        ValveLossCDASolver = 4
+        ValveLossVariableKc = 5
+        ValveLossCvKvManu = 6
+        ValveLossAdvanced = 7
+        ValveLossVariableCvKv = 8
     End Enum
 
     ' Opening type that follows variable data.

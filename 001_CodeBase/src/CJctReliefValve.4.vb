@@ -2,6 +2,20 @@ Option Strict Off
 Option Explicit On
 Partial Friend Class CJctReliefValve
 
+    ' What RawDataManager.AddRawDataReference returns when no reference was added (a zero file
+    ' index).
+    Private Enum GREASERetCode
+        GE_Fail = 0
+    End Enum
+
+    ' Yes/no settings of the system data: VariableProperties is 1 when the properties vary.
+    Private NotInheritable Class ANSWERS
+        Public Enum enumYesNo
+            ansYes = 1
+        End Enum
+    End Class
+
+
     ' Loss models of the relief valve (LossType). The variable Cv and Kv tables are 5 and 8, as
     ' VariableCvKvOK and the rate tables read them.
     Private Enum ReliefValveLossType
@@ -11,6 +25,13 @@ Partial Friend Class CJctReliefValve
         lossTypeFixed = 3
         lossTypeVariableCv = 5
         lossTypeVariableKv = 8
+    End Enum
+
+    ' The special conditions a relief valve accepts from the change-objects list: 0, where the
+    ' valve runs by its transient data (set 0), and 2, where it keeps its steady state (set 1).
+    Private Enum CustomCondition
+        custcondTransient = 0
+        custcondSteadyState = 2
     End Enum
 
     Public Function VariableCvKvOK(ByRef Parent As CJctCommon, ByRef msg As String) As Boolean

@@ -1519,4 +1519,12 @@ Friend Class CJctTeeWye
 		For I = 1 To MaxNumSplits
 		Next I
 	End Sub
+	' The number NumberText holds, written with Digits significant digits for the debug file,
+	' padded on the left to Width characters (0: no padding); text that is no number is kept.
+	Private Function FormatNum(ByVal NumberText As String, ByVal Digits As Integer, ByVal Width As Integer) As String
+		Dim Result As String = NumberText
+		If IsNumeric(NumberText) Then Result = CDbl(NumberText).ToString("G" & CStr(Max(Digits, 1)), System.Globalization.CultureInfo.InvariantCulture)
+		If Width > 0 Then Result = Result.PadLeft(Width)
+		Return Result
+	End Function
 End Class

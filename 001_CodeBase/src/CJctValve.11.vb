@@ -11,6 +11,13 @@ Partial Friend Class CJctValve
 
 
 
+    ' Loss types of the valve whose loss value comes from the percent-open table when
+    ' CvKvFromTable is set: the Cv (0) and Kv (7) types.
+    Private Enum GMValvLossType
+        Control_valve = 0
+        PID = 7
+    End Enum
+
     Private Enum jctvalvelistItems
         jctvalvelistSpecialCondition = 101
         jctvalvelistLossType = 102

@@ -2,6 +2,12 @@ Imports C1.Win.C1FlexGrid.Classic
 
 Partial Friend Class CJctValve
 
+    ' The line number that asks GetPropertyDefinedString to reset the property definitions.
+    Private Enum GetPropDefsFunctionCode
+        GetPropDefsNumber = -2
+    End Enum
+
+
     ' The 3-K loss type whose coefficients the user gives.
     Private Enum Darby3KLossTypeEnum
         Darby3KLoss = 11

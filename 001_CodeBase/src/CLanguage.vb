@@ -154,11 +154,11 @@ Friend Class CLanguage 'holds language data - is created as a global class
 
     '------------------------------------------------------------------------
     'public procedures
-    Public Function GetLangString(ByRef LangGroup As LangGroupEnum, ByRef EngString As String, Optional ByRef XXReplace As String = "", Optional ByRef YYReplace As String = "", Optional ByRef ZZReplace As String = "", Optional ByRef AAReplace As String = "") As String
+    Public Function GetLangString(ByRef LangGroup As LangGroupEnum, ByRef EngString As String, Optional ByRef XXReplace As String = "", Optional ByRef YYReplace As String = "", Optional ByRef ZZReplace As String = "", Optional ByRef AAReplace As String = "", Optional ByRef BBReplace As String = "", Optional ByRef CCReplace As String = "") As String
 
         ' Looks up EngString in the table for LangGroup when a language other than English is
         ' active, then fills the placeholders xxxx, yyyy, zzzz and aaaa from the optional
-        ' arguments. An empty argument leaves its placeholder in the text.
+        ' arguments (and bbbb, cccc). An empty argument leaves its placeholder in the text.
         Dim LangString As String
 
         ' Language 0 ignores the tables entirely, so tables left over from an earlier language
@@ -223,6 +223,8 @@ Friend Class CLanguage 'holds language data - is created as a global class
         If Len(YYReplace) > 0 Then LangString = ReplaceStringWithString(LangString, "yyyy", YYReplace, False)
         If Len(ZZReplace) > 0 Then LangString = ReplaceStringWithString(LangString, "zzzz", ZZReplace, False)
         If Len(AAReplace) > 0 Then LangString = ReplaceStringWithString(LangString, "aaaa", AAReplace, False)
+        If Len(BBReplace) > 0 Then LangString = ReplaceStringWithString(LangString, "bbbb", BBReplace, False)
+        If Len(CCReplace) > 0 Then LangString = ReplaceStringWithString(LangString, "cccc", CCReplace, False)
 
         GetLangString = LangString
 

@@ -96,6 +96,12 @@ Partial Module COMPDATA
                 Me.ColorRGB(i) = OtherWorkspacePref.ColorRGB(i)
             Next i
         End Sub
+        ' GridSizeIndex: 0 is no grid; the small grid has 8 pixel cells, 2 has 32 and the medium
+        ' grid 64.
+        Public Enum GridSizeEnum
+            SmallGrid = 1
+            MediumGrid = 3
+        End Enum
     End Structure
 
     ''' <summary>
@@ -160,6 +166,18 @@ Partial Module COMPDATA
         Public NFPAPipeMaterial As String
         Public NFPAAmbientPressure As Single
         Public NFPAAmbientPressureUnits As String
+        ' Enter closes the dialogs; what the scenario comparison shows (moved from ComponentData).
+        Public EnterToCloseForm As Boolean
+        Public ScenCompareShowAllObjs As Boolean
+        Public ScenCompareShowAllParams As Boolean
+        Public ScenCompareColorDifferences As Boolean
+
+        ' Whether an option is allowed (ExtrapolateData: 1 extrapolates past the last point of a
+        ' table, 0 holds the last point).
+        Public Enum DisableOptionEnum
+            NoAllow = 0
+            Allow = 1
+        End Enum
     End Structure
 	
 
@@ -254,6 +272,9 @@ Partial Module COMPDATA
         ''' </summary>
         objtypeLast = 39
 
+        ' The junction types the graph restoration points set up, by their JunctionTypeEnum codes.
+        control_valve = JunctionTypeEnum.CONTROL_VALVE
+        pump = JunctionTypeEnum.PUMP
     End Enum
 
     ''' <summary>
@@ -555,6 +576,22 @@ Partial Module COMPDATA
         'Version 6.0
         Dim PressureMinAllowed As Single
 
+        ' The matrix method the solver starts with (MatrixMethod; the methods GetMatrixMethodText
+        ' lists are 0 to 2).
+        Public Enum MatrixMethods
+            STRIP_MATRIX_SOLUTION_ENUM = 0
+        End Enum
+
+        ' RelaxationType: 0 lets the solver relax by itself (no relaxation given), 1 fixed factors.
+        Public Enum RelaxTypeEnum
+            RelaxNone = 0
+        End Enum
+
+        ' KeepHistory: 0 keeps no iteration history past the first thousand iterations.
+        Public Enum KeepHistoryType
+            KeepNoHist = 0
+        End Enum
+
     End Structure
 
 
@@ -709,7 +746,94 @@ Partial Module COMPDATA
         prmJctWeirDownstreamBottomElev = 2807
         prmJctWeirDownstreamWeirHeight = 2808
         prmJctWeirDownstreamArea = 2809
-
+        ' Parameters the API and the change objects of newer files name (moved from ComponentData).
+        prmPipeHeatFlux = 31
+        prmPipeHeatRate = 32
+        prmPipeAmbTemp = 33
+        prmPipeAmbVelocity = 34
+        prmPipeSoilTemp = 35
+        prmPipeBuriedDepth = 36
+        prmPipeWallThickness = 37
+        prmPipeModElasticity = 38
+        prmPipePoissonRatio = 39
+        prmPipeUserWavespeed = 40
+        prmPipeUserExtConvectionCoeff = 41
+        prmPipeUserIntConvectionCoeff = 42
+        prmPipeAnnularOD = 43
+        prmPipeAnnularID = 44
+        prmPipeMaterial = 45
+        prmJctCommInitialGuessPressure = 8
+        prmJctCommInitialGuessTemperature = 9
+        prmJctAirValveType = 2500
+        prmJctAirValveOrificeCdAInflow = 2501
+        prmJctAirValveOrificeCdAOutflow = 2502
+        prmJctAirValveOrificeCdAIntermediate = 2503
+        prmJctAirValveGasPressure = 2504
+        prmJctAirValveGasTemperature = 2505
+        prmJctAirValveInitialGasMass = 2506
+        prmJctAirValveCrackPressure = 2507
+        prmJctAirValveTrigger = 2508
+        prmJctAChangeCdA = 501
+        prmJctCheckVlvFBArea = 1001
+        prmJctCheckVlvEstVelDecelerationInterval = 1002
+        prmJctCheckVlvFBSwingDistanceToCG = 1003
+        prmJctCheckVlvCustomVelForwardCloseVelocity = 1004
+        prmJctCheckVlvFBSwingInertia = 1005
+        prmJctCheckVlvFBTransMaxLength = 1006
+        prmJctCheckVlvEstVelMinVelocityToOpen = 1007
+        prmJctCheckVlvCustomVelPressureToOpen = 1008
+        prmJctCheckVlvFBSpringConst = 1009
+        prmJctCheckVlvFBTransSpringForce = 1010
+        prmJctCheckVlvFBSwingSpringTorque = 1011
+        prmJctCheckVlvFBWeight = 1012
+        prmJctCheckVlvXt = 1013
+        prmJctCheckVlvCdA = 1014
+        prmJctCtrlValveXt = 902
+        prmJctElbowCdA = 601
+        prmJctGasAccTankVolume = 2202
+        prmJctGasAccTankHeight = 2203
+        prmJctGasAccTankLength = 2204
+        prmJctGasAccTankDiameter = 2205
+        prmJctGasAccTankMaxGasVolume = 2206
+        prmJctGasAccTankMinGasVolume = 2207
+        prmJctGasAccTankPrechargePress = 2208
+        prmJctGasAccTankPrechargeVol = 2209
+        prmJctGasAccTankPrechargeTemp = 2210
+        prmJctGenCompCdA = 2001
+        prmJctHEXOverallHTCoef = 1506
+        prmJctHEXHTArea = 1507
+        prmJctHEXDesignFctHT = 1508
+        prmJctOrificeCdA = 1204
+        prmJctPresKnownCdA = 402
+        prmJctPumpSpeedRPM = 1703
+        prmJctPumpChkVlvVelToClose = 1704
+        prmJctPumpChkVlvDeltaHeadReopen = 1705
+        prmJctPumpSubmergedSuctionPress = 1706
+        prmJctPumpImpellerRatioPct = 1707
+        prmJctPumpPDNumHeads = 1708
+        prmJctPumpPDOperatingSpeed = 1709
+        prmJctPumpNominalEff = 1710
+        prmJctPumpSurfacePressureHGL = 1711
+        prmJctPumpLiquidDepth = 1712
+        prmJctPumpSuctionTeperature = 1713
+        prmJctPumpPolyConst = 1714
+        prmJctReliefVlvSetPres = 2101
+        prmJctReliefVlvXt = 2103
+        prmJctReliefVlvCdA = 2104
+        prmJctReliefVlvBlowdownPres = 2105
+        prmJctReliefVlvOverPres = 2106
+        prmJctReliefVlvRemoteHighPres = 2107
+        prmJctReliefVlvRemoteLowPres = 2108
+        prmJctReliefVlvExitTemp = 2109
+        prmJctScreenCdA = 1401
+        prmJctSprayCdA = 1605
+        prmJctSprayGeometry = 1606
+        prmJctSprayExitType = 1607
+        prmJctSprayLossType = 1608
+        prmJctVlvXt = 805
+        prmJctVlvCdA = 806
+        prmJctVenturiCdA = 1301
+        prmJctVenturiFlowArea = 1302
     End Enum
 	
 

@@ -981,4 +981,25 @@ Partial Module COMPDATA
         oldtype = 0
     End Enum
 
+    ' The special conditions the SCADA data read gives the objects, in this program's codes
+    ' (GlobalMod.SpecCondEnum): a closed check valve is closed; a running pump, an open valve and
+    ' the flow, position and pressure settings of controls leave the object in normal operation.
+    Public Enum SpecCondEnum
+        None = GlobalMod.SpecCondEnum.SPECIAL_NONE
+        PumpOn = GlobalMod.SpecCondEnum.SPECIAL_NONE
+        ValveOpen = GlobalMod.SpecCondEnum.SPECIAL_NONE
+        FlowPosition = GlobalMod.SpecCondEnum.SPECIAL_NONE
+        ScadaValveFlow = GlobalMod.SpecCondEnum.SPECIAL_NONE
+        PressureSetting = GlobalMod.SpecCondEnum.SPECIAL_NONE
+        CheckClosed = GlobalMod.SpecCondEnum.SPECIAL_CLOSED
+    End Enum
+
+    ' Curve fit types of the heat exchanger data: a polynomial or X-Y data.
+    Public Enum CurveFitTypeEnum
+        CRV_POLY = curvefittypeEnums.curvefittypePolynomial
+        CRV_XY = curvefittypeEnums.curvefittypeXYInterpolation
+    End Enum
+
+    Public IsImportInProgress As Boolean = False 'Flag used during file import to determine whether the app is currently importing
+
 End Module

@@ -4,6 +4,13 @@ Option Explicit On
 Partial Friend Class CPipe
 
 
+    ' Variable-property settings of the system (COMPDATA.SystemData.VariableProperties) under
+    ' which each pipe carries its own fluid: variable properties (1) and group fluids (3).
+    Private Enum SYSTEM_VAR_PROPERTIES
+        VARPROP_PIPE_ONLY = 1
+        VARPROP_PIPE_AND_NODE = 3
+    End Enum
+
     'clsAddLoss specific properties
 
     'Variables for NSL curve relating resistance to liquid level
@@ -317,7 +324,7 @@ Partial Friend Class CPipe
                 mvarHToP = mvarrho * COMPDATA.SystemData.Gravity * 0.0069444438888889
                 ' do check on downstreampump
                 If DownstreamJctIndex > 0 Then
-                    If JctObj(DownstreamJctIndex).JctType = CJunction.jcttypeENUM.PumpNode Then
+                    If JctObj(DownstreamJctIndex).JctType = JunctionTypeEnum.PUMP Then
                         Call JctObj(DownstreamJctIndex).JPump.UpdateDensityDependentValues()
                     End If
                 End If

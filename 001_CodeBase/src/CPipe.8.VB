@@ -51,6 +51,15 @@ Partial Friend Class CPipe
         SP_SERVICESTART = 39
         SP_SERVICEEND = 40
     End Enum
+
+    ' Codes of the geometry data listed for selection, after those of SELPROPCODE.
+    Private Const SPROPCRITDIAM As Integer = 41
+    Private Const SPROPCRITDIAMO As Integer = 42
+    Private Const SPROPDUCT_WIDTH As Integer = 43
+    Private Const SPROPDUCT_HEIGHT As Integer = 44
+    Private Const SPROPAREA As Integer = 45
+    Private Const SPROPPIPEWETTEDPERIMETERTOTAL As Integer = 46
+    Private Const SPROPIG As Integer = 47
 	
 	'Pipe Variables
 	

@@ -463,6 +463,17 @@ Friend Class CPipeAddLoss
         End Get
     End Property
 	
+    ''' <summary>
+    ''' True when loss Index is one this pipe has: a count above zero of an item of the loss
+    ''' list (LossIndex above zero).
+    ''' </summary>
+    Public ReadOnly Property LossInPipe(ByVal Index As Integer) As Boolean
+        Get
+            If Index <= 0 Or Index > mvarNumAddLosses Then Exit Property
+            LossInPipe = mvarQuantity(Index) > 0 And mvarLossIndex(Index) > 0
+        End Get
+    End Property
+
     Public ReadOnly Property NumAddLosses() As Integer
         Get
             NumAddLosses = mvarNumAddLosses

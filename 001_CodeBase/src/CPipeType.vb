@@ -600,6 +600,12 @@ Friend Class CPipeType
         RemoveInsulationDataSet = True
     End Function
 
+    ' Database sources that outrank the others when a default data set is picked: the
+    ' program's own database.
+    Private Enum DatabaseSource
+        EVMTMST = CDatabaseObject.dbsourcetypeEnum.dbsourcetypeInternal
+    End Enum
+
     Private Sub SetInsulationDataSetAsDefault(ByRef ProposedDataSetDefault As String, Optional ByRef SourceDBIndex As Integer = 2, Optional ByRef DataStructureOrigin As Integer = 0)
         Dim Precedence As Integer, ProposedPrecedence As Integer, CurrentInsulationDataSetIndex As Integer, ProposedInsulationDataSetIndex As Integer, Origin As Integer
         ' Rules: with no current and no proposed default, the first set wins. With only a proposed

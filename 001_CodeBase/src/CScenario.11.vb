@@ -2,16 +2,17 @@ Partial Friend Class CScenario
 
     ''' <summary>
     ''' Copies the workspace globals into this scenario. With DoObjcts False only the settings are
-    ''' saved, and the junction and pipe arrays keep their old contents.
+    ''' saved, and the junction and pipe arrays keep their old contents. With UpdateStatus False the
+    ''' steps are not shown in the status bar.
     ''' </summary>
-    Public Sub UpdateScenario(Optional ByRef DoObjcts As Boolean = True)
+    Public Sub UpdateScenario(Optional ByRef DoObjcts As Boolean = True, Optional ByVal UpdateStatus As Boolean = True)
         'Rewrite the information about this scenario
         If EXE_Mode Then On Error Resume Next
         If TransOutFile IsNot Nothing Then
             TransOutFile.CloseFile(False)
         End If
 
-        FORMMDI.displayStatus("Updating Current Scenario -- Solution Control")
+        If UpdateStatus Then FORMMDI.displayStatus("Updating Current Scenario -- Solution Control")
         ' ScenarioChecklist must have an upper bound of at least 8.
         For i As Integer = 0 To 8
             ScenarioChecklist(i) = CInt(FORMMDI(i))
@@ -38,7 +39,7 @@ Partial Friend Class CScenario
         ScenarioTransientControlData = TransientControl
         Me.UpdateCurrentScenarioTransientControl(False)
 
-        FORMMDI.displayStatus("Updating Current Scenario -- Fluid Data")
+        If UpdateStatus Then FORMMDI.displayStatus("Updating Current Scenario -- Fluid Data")
 
         ScenarioSysProps.CopyMeFrom(SystemData)
         ' Cleared first so that groups no longer applied do not carry over. Only applied groups
@@ -54,7 +55,7 @@ Partial Friend Class CScenario
         Me.UpdateCurrentScenarioSysProps(False)
 
 
-        FORMMDI.displayStatus("Updating Current Scenario -- Output Control")
+        If UpdateStatus Then FORMMDI.displayStatus("Updating Current Scenario -- Output Control")
         ScenarioOutputData.CopyMeFrom(OutputData)
 
         Me.NumScenarioJctDeltas = NumJctDeltas
@@ -75,21 +76,21 @@ Partial Friend Class CScenario
 
         Me.UpdateCurrentScenarioOutputData(False)
 
-        FORMMDI.displayStatus("Updating Current Scenario -- Visual Report Control")
+        If UpdateStatus Then FORMMDI.displayStatus("Updating Current Scenario -- Visual Report Control")
         ScenarioVRData.CopyMeFrom(VisualOutput)
         Me.UpdateCurrentScenarioVRControl(False)
 
 
-        FORMMDI.displayStatus("Updating Current Scenario -- Sizing Control")
+        If UpdateStatus Then FORMMDI.displayStatus("Updating Current Scenario -- Sizing Control")
         ScenarioOptCtrl.CopyMeFrom(OptimizationData)
         Me.UpdateCurrentScenarioOptCtrl(False)
 
-        FORMMDI.displayStatus("Updating Current Scenario -- Cost Settings")
+        If UpdateStatus Then FORMMDI.displayStatus("Updating Current Scenario -- Cost Settings")
         ScenarioCostSettings.CopyMeFrom(CostSettings)
         Me.UpdateCurrentScenarioCostSettings(False)
 
 
-        FORMMDI.displayStatus("Updating Current Scenario -- GSC Control")
+        If UpdateStatus Then FORMMDI.displayStatus("Updating Current Scenario -- GSC Control")
         ScenarioGSCCtrl.CopyMeFrom(GSCData)
         ' Only applied variables and goals are stored, by ID. Both lists are rebuilt from empty on
         ' each update.
@@ -111,10 +112,10 @@ Partial Friend Class CScenario
         End With
         Me.UpdateCurrentScenarioGSCCtrl(False)
 
-        FORMMDI.displayStatus("Updating Current Scenario -- Connected Databases")
+        If UpdateStatus Then FORMMDI.displayStatus("Updating Current Scenario -- Connected Databases")
         Me.UpdateCurrentScenarioDBConnections(False)
 
-        FORMMDI.displayStatus("Updating Current Scenario -- Groups")
+        If UpdateStatus Then FORMMDI.displayStatus("Updating Current Scenario -- Groups")
         Me.UpdateCurrentScenarioGroups(False)
 
         ' Deleted tags are cleaned up before anything is written, so they are not saved with the
@@ -130,7 +131,7 @@ Partial Friend Class CScenario
             GSCManager.ClearAllUnusedTags()
             WkspGroups.ClearDeletedObjs()
 
-            FORMMDI.displayStatus("Updating Current Scenario -- Junctions")
+            If UpdateStatus Then FORMMDI.displayStatus("Updating Current Scenario -- Junctions")
             JctTagRegister.CleanUpDeletedTags(False)
             Me.NumScenarioJcts = 0 ' reset count of junctions 
             Me.NumScenarioJctsTotal = 0 ' Reset Count Scenario 
@@ -171,7 +172,7 @@ Partial Friend Class CScenario
             Next J
             Array.Clear(MatchedJctTable, 0, MatchedJctTable.Length)
 
-            FORMMDI.displayStatus("Updating Current Scenario -- Pipes")
+            If UpdateStatus Then FORMMDI.displayStatus("Updating Current Scenario -- Pipes")
 
             PipeTagRegister.CleanUpDeletedTags(False)
             Me.NumScenarioPipes = 0 ' Reset count pipes 
@@ -245,7 +246,7 @@ Partial Friend Class CScenario
         End If
 
         ' Replaces the progress messages with the scenario name.
-        FORMMDI.displayStatus(GetTrimmedScenarioName(ScenarioMgr.CurrentPathName, "Scenario: "))
+        If UpdateStatus Then FORMMDI.displayStatus(GetTrimmedScenarioName(ScenarioMgr.CurrentPathName, "Scenario: "))
 
 
     End Sub

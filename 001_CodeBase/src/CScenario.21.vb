@@ -721,6 +721,140 @@ Partial Friend Class CScenario
     End Sub
 
     ''' <summary>
+    ''' Sets one tab of the output control in OutputData (and JctDeltas) back to the parent
+    ''' scenario's: 1 pipe, 2 junction, 3 pipe transient and 4 junction transient parameters;
+    ''' 5 pump, 6 valve, 7 heat exchanger and 8 tank summary parameters (with their transient
+    ''' summaries); 9 pipe sizing and 10 cost report parameters; 11 the general tab (title,
+    ''' reference and the general output sections); 12 the format and action tab; 13 the
+    ''' junction deltas; 14 slurry parameters; 0 all of them.
+    ''' </summary>
+    Public Sub SetOutputDataSameAsParent(ByVal OutputTab As Integer)
+        Dim I As Integer
+
+        If EXE_Mode Then On Error Resume Next
+
+        If OutputTab = 0 Then
+            OutputData.CopyMeFrom(mvarParentOutputData)
+        End If
+
+        With mvarParentOutputData
+            If OutputTab = 1 Then
+                OutputData.NumPipeParamsUsed = .NumPipeParamsUsed
+                OutputData.DisplayOrderPipe = CopyOf(.DisplayOrderPipe)
+            End If
+            If OutputTab = 2 Then
+                OutputData.NumJctParamsUsed = .NumJctParamsUsed
+                OutputData.DisplayOrderJct = CopyOf(.DisplayOrderJct)
+            End If
+            If OutputTab = 3 Then
+                OutputData.NumPipeTransParamsUsed = .NumPipeTransParamsUsed
+                OutputData.DisplayOrderPipeTrans = CopyOf(.DisplayOrderPipeTrans)
+            End If
+            If OutputTab = 4 Then
+                OutputData.NumJctTransParamsUsed = .NumJctTransParamsUsed
+                OutputData.DisplayOrderJctTrans = CopyOf(.DisplayOrderJctTrans)
+            End If
+            If OutputTab = 5 Then
+                OutputData.NumPumpSumParamsUsed = .NumPumpSumParamsUsed
+                OutputData.DisplayOrderPumpSum = CopyOf(.DisplayOrderPumpSum)
+                OutputData.NumPumpTransSumParamsUsed = .NumPumpTransSumParamsUsed
+                OutputData.DisplayOrderPumpTrans = CopyOf(.DisplayOrderPumpTrans)
+            End If
+            If OutputTab = 6 Then
+                OutputData.NumValveSumParamsUsed = .NumValveSumParamsUsed
+                OutputData.DisplayOrderValveSum = CopyOf(.DisplayOrderValveSum)
+                OutputData.NumValveTransSumParamsUsed = .NumValveTransSumParamsUsed
+                OutputData.DisplayOrderValveTrans = CopyOf(.DisplayOrderValveTrans)
+            End If
+            If OutputTab = 7 Then
+                OutputData.NumHexSumParamsUsed = .NumHexSumParamsUsed
+                OutputData.DisplayOrderHexSum = CopyOf(.DisplayOrderHexSum)
+                OutputData.NumHexTransSumParamsUsed = .NumHexTransSumParamsUsed
+                OutputData.DisplayOrderHexTrans = CopyOf(.DisplayOrderHexTrans)
+            End If
+            If OutputTab = 8 Then
+                OutputData.NumTankSumParamsUsed = .NumTankSumParamsUsed
+                OutputData.DisplayOrderTankSum = CopyOf(.DisplayOrderTankSum)
+                OutputData.NumTankTransSumParamsUsed = .NumTankTransSumParamsUsed
+                OutputData.DisplayOrderTankTrans = CopyOf(.DisplayOrderTankTrans)
+            End If
+            If OutputTab = 9 Then
+                OutputData.NumPipeOptParamsUsed = .NumPipeOptParamsUsed
+                OutputData.DisplayOrderPipeOpt = CopyOf(.DisplayOrderPipeOpt)
+            End If
+            If OutputTab = 10 Then
+                OutputData.NumCostReportParamsUsed = .NumCostReportParamsUsed
+                OutputData.DisplayOrderCostReport = CopyOf(.DisplayOrderCostReport)
+            End If
+            If OutputTab = 11 Then
+                OutputData.Title = .Title
+                OutputData.OutputReference = .OutputReference
+                OutputData.TitleFileName = .TitleFileName
+                OutputData.IterToler = .IterToler
+                OutputData.ModFluid = .ModFluid
+                OutputData.OverallPTF = .OverallPTF
+                OutputData.PumpDetail = .PumpDetail
+                OutputData.ValveDetail = .ValveDetail
+                OutputData.ShowControlValves = .ShowControlValves
+                OutputData.ShowReliefValves = .ShowReliefValves
+                OutputData.ShowCheckValves = .ShowCheckValves
+                OutputData.ShowRegularValves = .ShowRegularValves
+                OutputData.ShowThreeWayValves = .ShowThreeWayValves
+                OutputData.HexDetail = .HexDetail
+                OutputData.TankDetail = .TankDetail
+                OutputData.BalanceDetail = .BalanceDetail
+                OutputData.DetailedOptControls = .DetailedOptControls
+            End If
+            If OutputTab = 12 Then
+                OutputData.Digits = .Digits
+                OutputData.Limit = .Limit
+                OutputData.Exponential = .Exponential
+                OutputData.DecAlign = .DecAlign
+                OutputData.WrapHeaders = .WrapHeaders
+                OutputData.OutputToPrinter = .OutputToPrinter
+                OutputData.OutputToFile = .OutputToFile
+                OutputData.AutoTransfer = .AutoTransfer
+                OutputData.XferValveState = .XferValveState
+                OutputData.SaveModel = .SaveModel
+                OutputData.TimeFormat = .TimeFormat
+                OutputData.TimeFormatIndex = .TimeFormatIndex
+                OutputData.ShowOptOnly = .ShowOptOnly
+                OutputData.HighlightOpt = .HighlightOpt
+                OutputData.DontShowZeroCost = .DontShowZeroCost
+                OutputData.GroupPipeCosts = .GroupPipeCosts
+                OutputData.ShowSubTotalsOnly = .ShowSubTotalsOnly
+                OutputData.UnitStyle = .UnitStyle
+                OutputData.SubtotalNumDecimal = .SubtotalNumDecimal
+                OutputData.ItemsNumDecimal = .ItemsNumDecimal
+                OutputData.DesignAlertReverseColors = .DesignAlertReverseColors
+                OutputData.DesignAlertBackColor = .DesignAlertBackColor
+                OutputData.DesignAlertForeColor = .DesignAlertForeColor
+                OutputData.ShowGridsBW = .ShowGridsBW
+                OutputData.HeaderColor = .HeaderColor
+                OutputData.FixedColColor = .FixedColColor
+                OutputData.ShowResultsDiagCol = .ShowResultsDiagCol
+                OutputData.MaxMinTransientType = .MaxMinTransientType
+                OutputData.MaxMesagesPerJct = .MaxMesagesPerJct
+            End If
+            If OutputTab = 14 Then
+                OutputData.NumSlurryParamsUsed = .NumSlurryParamsUsed
+                OutputData.DisplayOrderSlurry = CopyOf(.DisplayOrderSlurry)
+                OutputData.NumSlurryTransParamsUsed = .NumSlurryTransParamsUsed
+                OutputData.DisplayOrderSlurryTrans = CopyOf(.DisplayOrderSlurryTrans)
+            End If
+        End With
+
+        If OutputTab = 0 Or OutputTab = 13 Then
+            NumJctDeltas = NumParentJctDeltas
+            ReDim JctDeltas(System.Math.Max(NumJctDeltas, 5))
+            For I = 1 To NumJctDeltas
+                JctDeltas(I) = ParentJctDeltas(I)
+            Next I
+        End If
+
+    End Sub
+
+    ''' <summary>
     ''' The 16 visual report show options as one comma-separated line, in the order the model
     ''' file's "VRShowOptions" line holds them (fields 1 to 4 are not used and written as 0).
     ''' </summary>
@@ -881,6 +1015,148 @@ Partial Friend Class CScenario
                   String.Join(vbCrLf, Missing) & vbCrLf & vbCrLf & "The junctions keep their data. Continue loading?",
                   MsgBoxStyle.Exclamation Or MsgBoxStyle.OkCancel, AFTAppName) = MsgBoxResult.Cancel Then Return -1
         Return 0
+    End Function
+
+    ''' <summary>
+    ''' Checks that every fitting or loss a pipe takes from the fittings and losses library (by its
+    ''' ID) is still found there (AddLossMgr). When some are missing the user is told which pipes
+    ''' hold them and asked whether to go on: -1 means the user cancelled, 0 that loading goes on.
+    ''' </summary>
+    Private Function CheckCustomFittingsLosses() As Integer
+        Dim Missing As New List(Of String)
+        Dim Entry As String
+
+        If AddLossMgr Is Nothing Then Return 0
+        For i As Integer = 1 To MaxPipeIndex
+            If PipeObj(i) Is Nothing Then Continue For
+            With PipeObj(i).AddLossObj
+                For k As Integer = 1 To .NumAddLosses
+                    If .LossID(k) > 0 AndAlso AddLossMgr.GetAddLossIndex(.LossID(k)) = 0 Then
+                        Entry = "Pipe " & ToSTR(PipeObj(i).Number) & " (" & Trim(PipeObj(i).Name) & "): fitting/loss ID " & ToSTR(.LossID(k))
+                        If Not Missing.Contains(Entry) Then Missing.Add(Entry)
+                    End If
+                Next k
+            End With
+        Next i
+        If Missing.Count = 0 Or BatchMode Then Return 0
+
+        If MsgBox("These fittings and losses used in the model are not in the fittings and losses library:" & vbCrLf & vbCrLf &
+                  String.Join(vbCrLf, Missing) & vbCrLf & vbCrLf & "Continue loading?",
+                  MsgBoxStyle.Exclamation Or MsgBoxStyle.OkCancel, AFTAppName) = MsgBoxResult.Cancel Then Return -1
+        Return 0
+    End Function
+
+    ''' <summary>
+    ''' Pipe sectioning settings of the scenario. This version keeps one set for the whole model
+    ''' (SectioningData), so every scenario gives that set.
+    ''' </summary>
+    Public Function GetScenarioSectioningProps() As COMPDATA.SectioningProperties
+        Return SectioningData
+    End Function
+
+    ''' <summary>
+    ''' The state the scenario stores for an add-on module (ModuleEnum value): the analysis type
+    ''' for XTS, the GSC and PFA access codes, the slurry model code for SSL and the sizing mode
+    ''' for APS and ANS. Nothing for any other module.
+    ''' </summary>
+    Public Function GetScenarioModuleStateValue(ByVal ModuleID As Integer) As Object
+        Select Case ModuleID
+            Case ModuleEnum.ModuleGSC
+                Return ScenarioGscAccess
+            Case ModuleEnum.ModuleXTS
+                Return ScenarioAnalysisType
+            Case ModuleEnum.ModuleSSL
+                Return ScenarioSSLModel
+            Case ModuleEnum.ModuleAPS, ModuleEnum.ModuleANS
+                Return ScenarioSizingDesignType
+            Case ModuleEnum.ModulePFA
+                Return ScenarioPFAAccess
+        End Select
+        Return Nothing
+    End Function
+
+    ''' <summary>
+    ''' Adds the scenario's Visual Report parameters to VRParamsConvertedForLayers as display-text
+    ''' parameters of the workspace layers: the steady image's (1) pipe and junction parameters in
+    ''' the pipe and junction output groups, the transient image's (2) in the transient groups (a
+    ''' negative ID there is the minimum, the layers take its magnitude). Units are the stored
+    ''' ones, else the output units of the parameter, else None.
+    ''' </summary>
+    Public Sub ConvertScenarioVRParamsToDisplayTextLayerParams()
+        Dim VRImage, Row, ParamID As Integer
+        Dim Group As OutputParamGroupEnum
+        Dim ObjType As COMPDATA.objtypesEnum
+        Dim Combo As Workspace_Layers_Module.ParameterCombination
+
+        EnsureScenarioUDTs()
+        With ScenarioVRData
+            For VRImage = 1 To 2
+                For Row = 1 To .NumPipeParams(VRImage)
+                    ParamID = System.Math.Abs(.PipeParameters(VRImage, Row))
+                    If ParamID = 0 Then Continue For
+                    Group = If(VRImage = 1, OutputParamGroupEnum.paramGroupPipe, OutputParamGroupEnum.paramGroupPipeTransient)
+                    ObjType = If(VRImage = 1, COMPDATA.objtypesEnum.objtypePipe, COMPDATA.objtypesEnum.objtypePipeTransient)
+                    Combo = New Workspace_Layers_Module.ParameterCombination(Group, ParamID, VRParamUnits(.PipeUnits(VRImage, Row), ObjType, ParamID))
+                    If Not VRParamsConvertedForLayers.Contains(Combo) Then VRParamsConvertedForLayers.Add(Combo)
+                Next Row
+                For Row = 1 To .NumJctParams(VRImage)
+                    ParamID = System.Math.Abs(.JctParameters(VRImage, Row))
+                    If ParamID = 0 Then Continue For
+                    Group = If(VRImage = 1, OutputParamGroupEnum.paramGroupJct, OutputParamGroupEnum.paramGroupJctTransient)
+                    ObjType = If(VRImage = 1, COMPDATA.objtypesEnum.objtypeJct, COMPDATA.objtypesEnum.objtypeJctTransient)
+                    Combo = New Workspace_Layers_Module.ParameterCombination(Group, ParamID, VRParamUnits(.JctUnits(VRImage, Row), ObjType, ParamID))
+                    If Not VRParamsConvertedForLayers.Contains(Combo) Then VRParamsConvertedForLayers.Add(Combo)
+                Next Row
+            Next VRImage
+        End With
+    End Sub
+
+    Private Function VRParamUnits(ByVal StoredUnits As String, ByVal ObjType As COMPDATA.objtypesEnum, ByVal ParamID As Integer) As String
+        If UnitsExist(StoredUnits) Then Return StoredUnits
+        VRParamUnits = GetOutputUnitsForType(ObjType, ParamID)
+        If Not UnitsExist(VRParamUnits) Then VRParamUnits = "None"
+    End Function
+
+    ''' <summary>
+    ''' The scenario's Visual Report colour map as a workspace colour map layer's settings: the
+    ''' steady image's map, or the transient image's when the steady one has no bands (a negative
+    ''' parameter there is the minimum). Bits 1 and 2 of VRColorMapOptions (colour pipes, colour
+    ''' labels) give what is coloured. Nothing when neither image has a band.
+    ''' </summary>
+    Public Function ConvertScenarioVRColorMapToColorMapLayer() As GRAPHICS.ColorMapInfo
+        Dim VRImage, Band As Integer
+        Dim Info As GRAPHICS.ColorMapInfo
+        Dim BandColor As AFTHSLColor
+
+        EnsureScenarioUDTs()
+        With ScenarioVRData
+            VRImage = 1
+            If .VRColorMaps(VRImage) <= 0 Then VRImage = 2
+            If .VRColorMaps(VRImage) <= 0 Or .VRColorMapParam(VRImage) = 0 Then Return Nothing
+
+            Info = New GRAPHICS.ColorMapInfo
+            Info.AutoChooseParameter = False
+            Info.UserInputExists = True
+            Info.ParamID = System.Math.Abs(.VRColorMapParam(VRImage))
+            Info.Group = If(VRImage = 1, OutputParamGroupEnum.paramGroupPipe, OutputParamGroupEnum.paramGroupPipeTransient)
+            Info.Units = If(UnitsExist(.VRColorMapUnits(VRImage)), .VRColorMapUnits(VRImage), "None")
+            Info.DisplayAbsValue = (.VRColorMapAbs(VRImage) <> 0)
+            If GetBit(1, .VRColorMapOptions) <> 0 And GetBit(2, .VRColorMapOptions) <> 0 Then
+                Info.ColorOption = GRAPHICS.ColorMapInfo.ColorOptions.Both
+            ElseIf GetBit(2, .VRColorMapOptions) <> 0 Then
+                Info.ColorOption = GRAPHICS.ColorMapInfo.ColorOptions.Labels
+            Else
+                Info.ColorOption = GRAPHICS.ColorMapInfo.ColorOptions.Pipes
+            End If
+            For Band = 1 To .VRColorMaps(VRImage)
+                BandColor = New AFTHSLColor(ColorTranslator.FromOle(.VRColorMapColor(VRImage, Band)))
+                If Not Info.ColorMap.ContainsKey(BandColor) Then
+                    Info.ColorMap.Add(BandColor, New Tuple(Of GRAPHICS.ColorMapInfo.Operators, Single)(CType(.VRColorMapOper(VRImage, Band), GRAPHICS.ColorMapInfo.Operators), .VRColorMapValue(VRImage, Band)))
+                End If
+            Next Band
+            Info.NumberOfConditions = Info.ColorMap.Count
+        End With
+        Return Info
     End Function
 
     Private Shared Function CopyOf(Of T)(ByVal Source() As T) As T()

@@ -455,7 +455,7 @@ Partial Friend Class CScenario
 
             mvarNumArchiveLegs = CodeBase.SolveMod.GetNumLegsInSolver
             For ii = 1 To mvarNumArchiveLegs
-                CodeBase.SOLVMOD2.ArchiveLegData(ii, objStr)
+                CodeBase.SolveMod.ArchiveLegData(ii, objStr)
                 mvarLegArchiveData(ii, mvarNumArchiveSets) = objStr.Data
             Next
 

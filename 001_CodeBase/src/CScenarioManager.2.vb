@@ -486,11 +486,11 @@ Partial Friend Class CScenarioManager
 
     End Sub
 
-    Public Sub UpdateCurrentScenario(ByRef UpdateChildren As Boolean)
+    Public Sub UpdateCurrentScenario(ByRef UpdateChildren As Boolean, Optional ByVal UpdateStatus As Boolean = True)
         If EXE_Mode Then On Error Resume Next
         'Updates only current scenario
         If mvarCurrentNumber > 0 Then
-            Scenario(mvarCurrentNumber).UpdateScenario(True)
+            Scenario(mvarCurrentNumber).UpdateScenario(True, UpdateStatus)
             Scenario(mvarCurrentNumber).ScenarioDataSavedFlag = ModelSavedFlag
         End If
     End Sub

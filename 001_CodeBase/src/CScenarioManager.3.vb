@@ -450,9 +450,10 @@ ErrHandler:
     ''' Depth-first walk from CurrentScenarioNum: each scenario is appended to ScenarioNumOrder
     ''' before its children, so the list is always parent-before-child. Children are found by
     ''' matching their Parent string to this scenario's FullPath; a scenario whose Parent matches no
-    ''' visited path is never added.
+    ''' visited path is never added. DoConversion False builds the strings without converting
+    ''' older data; PreventStatusUpdates keeps the progress out of the status bar.
     ''' </summary>
-    Private Sub RecurseAndBuildFullDataStrings(ByRef CurrentScenarioNum As Integer, ByRef OrigFileAppNum As appNumbers, ByRef OrigFileVer As Single, ByRef NumScenariosDone As Integer, ByRef ScenarioNumOrder() As Integer)
+    Friend Sub RecurseAndBuildFullDataStrings(ByRef CurrentScenarioNum As Integer, ByRef OrigFileAppNum As appNumbers, ByRef OrigFileVer As Single, ByRef NumScenariosDone As Integer, ByRef ScenarioNumOrder() As Integer, Optional ByVal DoConversion As Boolean = True, Optional ByVal PreventStatusUpdates As Boolean = False)
 
         Dim i, j As Integer
         Dim NumJcts As Integer
@@ -467,7 +468,7 @@ ErrHandler:
         With mvarScenario(CurrentScenarioNum)
             ' Supplies NumJcts and NumPipes, which size the parent arrays for this scenario's
             ' children.
-            Call .SetFullDataStrings(NumJcts, NumPipes, True, OrigFileAppNum, OrigFileVer)
+            Call .SetFullDataStrings(NumJcts, NumPipes, DoConversion, OrigFileAppNum, OrigFileVer)
 
             System.Windows.Forms.Application.DoEvents()
             If Not FormCancelGlobal Is Nothing Then
@@ -487,7 +488,7 @@ ErrHandler:
                     End If
                 End If
 
-                FORMMDI.displayStatus("Recurse and Build Full Data Strings - " & j)
+                If Not PreventStatusUpdates Then FORMMDI.displayStatus("Recurse and Build Full Data Strings - " & j)
 
                 ' The parent arrays are class fields and the recursive call below refills them for
                 ' its own children, so they are rebuilt from this scenario before every child, not
@@ -511,7 +512,7 @@ ErrHandler:
                         Next i
                     End With
 
-                    Call RecurseAndBuildFullDataStrings(j, OrigFileAppNum, OrigFileVer, NumScenariosDone, ScenarioNumOrder)
+                    Call RecurseAndBuildFullDataStrings(j, OrigFileAppNum, OrigFileVer, NumScenariosDone, ScenarioNumOrder, DoConversion, PreventStatusUpdates)
 
                 End If
             Next j

@@ -37,6 +37,9 @@ Partial Friend Class CScenarioManager
     ''' <param name="ForceAddingName"></param>
     ''' <param name="TempReadOnlyFlag"></param>
     ''' <param name="TempScenarioType"></param>
+    ''' <param name="ReadingFromFile">True while the model file is read; this version keeps no other record
+    ''' of the scenario tree to update, so the flag changes nothing here.</param>
+    ''' <param name="ScenarioLayerPresetID">Workspace layer preset the scenario opens with (0 none).</param>
     ''' <returns></returns>
     ''' <remarks>
     ''' Little caution before using: If notes are not given the default value (null string) will be inserted. This may cause
@@ -51,7 +54,9 @@ Partial Friend Class CScenarioManager
             Optional ByRef NewBatch As Boolean = False, _
             Optional ByRef ForceAddingName As Boolean = False, _
             Optional ByVal TempReadOnlyFlag As Integer = 0, _
-            Optional ByVal TempScenarioType As Integer = 0 _
+            Optional ByVal TempScenarioType As Integer = 0, _
+            Optional ByVal ReadingFromFile As Boolean = False, _
+            Optional ByVal ScenarioLayerPresetID As Integer = 0 _
             ) As Integer
 
         ' -----------------------------------------------------------
@@ -98,6 +103,7 @@ Partial Friend Class CScenarioManager
             .IncludeInBatchFile = NewBatch
             .ReadOnlyScenarioFlag = TempReadOnlyFlag
             .ScenarioTypeFlag = TempScenarioType
+            .ScenarioLayerPresetID = ScenarioLayerPresetID
         End With
 
         AddScenario = DRIVERS.ERROR_NONE

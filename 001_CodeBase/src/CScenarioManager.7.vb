@@ -108,7 +108,7 @@ Partial Friend Class CScenarioManager
 
     End Function
     ' 
-    Public Sub LoadNewScenario(ByRef ScenarioPathName As String, Optional ByRef LoadLast As Boolean = False)
+    Public Sub LoadNewScenario(ByRef ScenarioPathName As String, Optional ByRef LoadLast As Boolean = False, Optional ByVal LoadWkspObjsOnly As Boolean = False)
 
         If EXE_Mode Then On Error Resume Next
 
@@ -162,7 +162,9 @@ Partial Friend Class CScenarioManager
                 LoadNewScenario(ScenarioPathName, True)
             End If
         Else
-            If (FORMInput.WindowState <> FormWindowState.Minimized) Then
+            ' With LoadWkspObjsOnly only the workspace objects are loaded; the input window is
+            ' left as it is.
+            If Not LoadWkspObjsOnly AndAlso (FORMInput.WindowState <> FormWindowState.Minimized) Then
                 FormInputFillData()
                 ArrangeFormInput()
             End If
@@ -586,9 +588,7 @@ Partial Friend Class CScenarioManager
         End If
 
         ' Clear and disable the undo/redo actions
-        UndoRedoManager.ClearUndoList(UndoRedoMgr.actionListArchetypeEnum.listArchetypeWorkspace)
-        UndoRedoManager.ClearRedoList(UndoRedoMgr.actionListArchetypeEnum.listArchetypeWorkspace)
-        LoadUndoRedoMenus(FORMMenus.tb_Workspace_Undo, FORMMenus.ts_Undo, FORMMenus.tb_Workspace_Redo, FORMMenus.ts_Redo, UndoRedoMgr.actionListArchetypeEnum.listArchetypeWorkspace)
+        FORMWorkspace.DiagramWS.Document.UndoManager.Clear()
 
         ProcessingUnarchive = False 'default setting
         SolverError = SolverErrorEnum.NO_ERRORS
@@ -887,6 +887,12 @@ ErrorHandler:
         Loop
 
     End Sub
+
+    ' Object kinds MergeData and FindParentArrayIndex take: 1 junctions, 2 pipes.
+    Private Enum ComponentType
+        JCT = 1
+        PIPE = 2
+    End Enum
 
     Private Sub MergeData(ByRef ObjType As Integer, ByRef DataString As String)
 

@@ -564,9 +564,9 @@ Friend Class CTagRegister
             outstr = ""
             For m = 1 To CTN.NumScenarios
                 If m = 1 Then
-                    outstr = "   (#" & ToSTR(m) & ") " & CTN.Scenario(m)
+                    outstr = "   (#" & ToSTR(m) & ") " & CTN.TagScenario(m)
                 Else
-                    outstr = outstr & ", (#" & ToSTR(m) & ") " & CTN.Scenario(m)
+                    outstr = outstr & ", (#" & ToSTR(m) & ") " & CTN.TagScenario(m)
                 End If
             Next m
             If Len(outstr) > 0 Then
@@ -590,7 +590,7 @@ Friend Class CTagRegister
                 CTN = mvarTagNode(z)
                 For i = 1 To CTN.NumScenarios
                     ' Tags are matched to a scenario by comparing full path strings.
-                    If CTN.Scenario(i) = ScenName Then
+                    If CTN.TagScenario(i) = ScenName Then
                         TagInScreen = TagInScreen + 1
                         outstr = outstr & " " & ToSTR(CTN.TagNumber)
                         Exit For
@@ -750,5 +750,25 @@ Friend Class CTagRegister
 
     End Sub
 
+
+    ''' <summary>
+    ''' The registered tags, each with True when the current scenario uses it. OtherScenariosOnly
+    ''' leaves out the tags of the current scenario, and UsedOnly the tags no scenario uses.
+    ''' </summary>
+    Public Function GetTagDictionary(ByVal OtherScenariosOnly As Boolean, ByVal UsedOnly As Boolean) As Dictionary(Of Integer, Boolean)
+        Dim Tags As New Dictionary(Of Integer, Boolean)
+        Dim z As Integer = mvarStartIndex
+        Dim InCurrent As Boolean
+        Do Until z = 0
+            With mvarTagNode(z)
+                InCurrent = .IsTagInCurrentScenario()
+                If Not (OtherScenariosOnly And InCurrent) And Not (UsedOnly And .NumScenarios = 0) Then
+                    If Not Tags.ContainsKey(.TagNumber) Then Tags.Add(.TagNumber, InCurrent)
+                End If
+                z = .NextTagIndex
+            End With
+        Loop
+        Return Tags
+    End Function
 
 End Class

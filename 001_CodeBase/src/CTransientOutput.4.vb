@@ -636,6 +636,154 @@ Partial Friend Class CTransientOutput
 
     End Sub
 
+    ''' <summary>
+    ''' Writes one value of the file: the next 4-byte record in binary mode, the next line in text
+    ''' mode (the form every reader of this class takes back).
+    ''' </summary>
+    Private Sub WriteFileValue(ByVal Value As Single)
+        If Not ASCIIFile Then
+            FilePut(OutFileNum, Value)
+        Else
+            PrintLine(OutFileNum, Value)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Writes, for positions 1 to Count, the parameter ID that RecOrder puts at that position
+    ''' (RecOrder is indexed by ID and holds the 1-based position, as SetupOutputOrder fills it).
+    ''' </summary>
+    Private Sub WriteParamIDList(ByVal RecOrder() As Integer, ByVal Count As Integer)
+        Dim Position As Integer
+        Dim ParamID As Integer
+        Dim FoundID As Integer
+        For Position = 1 To Count
+            FoundID = 0
+            If RecOrder IsNot Nothing Then
+                For ParamID = 1 To UBound(RecOrder)
+                    If RecOrder(ParamID) = Position Then
+                        FoundID = ParamID
+                        Exit For
+                    End If
+                Next ParamID
+            End If
+            WriteFileValue(CSng(FoundID))
+        Next Position
+    End Sub
+
+    ''' <summary>
+    ''' Writes the parameter-ID lists that follow the general header, in the order
+    ''' ReadOutputParamOrder reads them: pipe, pipe static, junction, junction static, pump, valve,
+    ''' heat exchanger, tank and sized pipe lists, then (with pure fluids) the fluid IDs and the
+    ''' fluid parameter IDs of pipes and junctions, then the pipe and junction cost report lists.
+    ''' </summary>
+    Private Sub WriteOutputParamOrder()
+        If EXE_Mode Then On Error Resume Next
+
+        Dim I As Integer
+
+        WriteParamIDList(PipeParamRecOrder, NumParamsPerPipe)
+        WriteParamIDList(PipeParamRecOrderStatic, NumParamsPerPipeStatic)
+        WriteParamIDList(JctParamRecOrder, NumParamsPerJct)
+        WriteParamIDList(JctParamRecOrderStatic, NumParamsPerJctStatic)
+        WriteParamIDList(PumpParamRecOrder, NumParamsPerPump)
+        WriteParamIDList(ValveParamRecOrder, NumParamsPerValve)
+        WriteParamIDList(HexParamRecOrder, NumParamsPerHex)
+        WriteParamIDList(TankParamRecOrder, NumParamsPerTank)
+        WriteParamIDList(OptPipeParamRecOrder, NumParamsPerOptPipe)
+
+        If NumPureFluidsInFile > 0 Then
+            For I = 1 To NumPureFluidsInFile
+                WriteFileValue(CSng(PureFluidID(I)))
+            Next I
+            For I = 1 To NumFluidPramsPerPipe
+                WriteFileValue(CSng(FluidPipeParamID(I)))
+            Next I
+            For I = 1 To NumFluidPramsPerJct
+                WriteFileValue(CSng(FluidJctParamID(I)))
+            Next I
+        End If
+
+        WriteParamIDList(PipeParamRecOrderCostReport, NumParamsPerPipeCostReport)
+        WriteParamIDList(JctParamRecOrderCostReport, NumParamsPerJctCostReport)
+    End Sub
+
+    ''' <summary>
+    ''' Writes the water hammer description block that ReadTransWHDesc reads: per pipe its number
+    ''' of computing sections and its output type, then per pipe its number of output sections,
+    ''' then five output section numbers per pipe, then per junction its number of transient
+    ''' parameters (8 records per pipe and 1 per junction). This program's steady solver divides no
+    ''' pipe into computing sections and records no transient junction parameters, so those counts
+    ''' are 0; the output sections are the pipe's own.
+    ''' </summary>
+    Private Sub SetupAndWriteTransWHDesc()
+        If EXE_Mode Then On Error Resume Next
+
+        Dim I As Integer
+        Dim J As Integer
+
+        For I = 1 To NumPipesInFile
+            WriteFileValue(0)   'computing sections
+            WriteFileValue(0)   'output type
+        Next I
+        For I = 1 To NumPipesInFile
+            WriteFileValue(CSng(GlobalMod.PipeObj(I).NumTransientOutputSections))
+        Next I
+        For I = 1 To NumPipesInFile
+            For J = 1 To 5
+                If J <= GlobalMod.PipeObj(I).NumTransientOutputSectionsUser Then
+                    WriteFileValue(CSng(GlobalMod.PipeObj(I).TransientOutputSectionsUser(J)))
+                Else
+                    WriteFileValue(0)
+                End If
+            Next J
+        Next I
+        For I = 1 To NumJctsInFile
+            WriteFileValue(0)   'transient parameters of the junction
+        Next I
+    End Sub
+
+    ''' <summary>
+    ''' The XStream description block has the layout of the water hammer one (ReadXStreamDesc reads
+    ''' the same records).
+    ''' </summary>
+    Private Sub SetupAndWriteXStreamDesc()
+        SetupAndWriteTransWHDesc()
+    End Sub
+
+    ''' <summary>
+    ''' Writes the static area: for each static pipe parameter in record order, its value for every
+    ''' pipe, then the same for the static junction parameters (the layout GetRecord reads through
+    ''' PipeParamRecOrderStatic and JctParamRecOrderStatic).
+    ''' </summary>
+    Private Sub WriteStaticArea()
+        If EXE_Mode Then On Error Resume Next
+
+        Dim i As Integer
+        Dim ObjIndex As Integer
+        Dim pipeOutput() As Double
+        Dim jctOutput() As Double
+
+        ReDim pipeOutput(NumPipesInFile)
+        For i = 1 To UBound(PipeParamRecOrderStatic)
+            If PipeParamRecOrderStatic(i) > 0 Then
+                GetPipeOutputVars(pipeOutput, i)
+                For ObjIndex = 1 To NumPipesInFile
+                    WriteFileValue(CSng(pipeOutput(ObjIndex)))
+                Next ObjIndex
+            End If
+        Next i
+
+        ReDim jctOutput(NumJctsInFile)
+        For i = 1 To UBound(JctParamRecOrderStatic)
+            If JctParamRecOrderStatic(i) > 0 Then
+                GetJctOutputVars(jctOutput, i)
+                For ObjIndex = 1 To NumJctsInFile
+                    WriteFileValue(CSng(jctOutput(ObjIndex)))
+                Next ObjIndex
+            End If
+        Next i
+    End Sub
+
     Sub WriteTransWHOutput()
         'Write warm-hold output to archive or summary file
         If Not FileIsOpen Then

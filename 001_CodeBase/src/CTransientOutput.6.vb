@@ -62,7 +62,7 @@ Partial Friend Class CTransientOutput
         ReDim PumpTags(NumPumpsInFile)
         ReDim PumpObjIndex(NumPumpsInFile)
         For i = 1 To GlobalMod.MaxJctIndex
-            If JctObj(i).JctType = GlobalEnums.ComponentType.PumpJunction Then
+            If JctObj(i).JctType = JunctionTypeEnum.PUMP Then
                 l = l + 1
                 ObjIndex = i
                 tmpTag = JctObj(i).Number
@@ -87,13 +87,13 @@ Partial Friend Class CTransientOutput
         l = 0
         ReDim ValveTags(NumValvesInFile)
         ReDim ValveObjIndex(NumValvesInFile)
-        ' A dead-end valve matches the Select and the If below, so it takes two slots: first its
+        ' A three-way valve (the dead-end valve of the file layout) matches the Select and the If below, so it takes two slots: first its
         ' own tag with index i, then the negated tag with index -i. NumValvesInFile must count
-        ' each dead-end valve twice. For example, 3 throttle valves and 2 dead-end valves give 7
+        ' each three-way valve twice. For example, 3 control valves and 2 three-way valves give 7
         ' entries.
         For i = 1 To GlobalMod.MaxJctIndex
             Select Case JctObj(i).JctType
-                Case GlobalEnums.ComponentType.PrimaryValve, GlobalEnums.ComponentType.ThrottleValve, GlobalEnums.ComponentType.PumpCheckValve, ComponentType.BackFlowPreventer, ComponentType.DeadEndValve
+                Case JunctionTypeEnum.VALVE, JunctionTypeEnum.CONTROL_VALVE, JunctionTypeEnum.CHECK_VALVE, JunctionTypeEnum.RELIEF_VALVE, JunctionTypeEnum.THREE_WAY_VALVE
                     l = l + 1
                     ObjIndex = i
                     tmpTag = JctObj(i).Number
@@ -107,7 +107,7 @@ Partial Friend Class CTransientOutput
             End Select
             'allow a negative Deadend Valve tag if not used
             'use a flag  JctObj(i).Number to identify it as a unused Deadend valve
-            If JctObj(i).JctType = ComponentType.DeadEndValve Then
+            If JctObj(i).JctType = JunctionTypeEnum.THREE_WAY_VALVE Then
                 l = l + 1
                 ' A negative object index marks the second entry of a dead-end valve. Code that
                 ' maps entries back to JctObj has to take the absolute value.
@@ -132,8 +132,8 @@ Partial Friend Class CTransientOutput
         ReDim HexTags(NumHexsInFile)
         ReDim HexObjIndex(NumHexsInFile)
         For i = 1 To GlobalMod.MaxJctIndex
-            ' The Hex group takes the junctions of type PipeOrificePlate.
-            If JctObj(i).JctType = GlobalEnums.ComponentType.PipeOrificePlate Then
+            ' The Hex group takes the heat exchanger junctions.
+            If JctObj(i).JctType = JunctionTypeEnum.HEAT_EXCH Then
                 l = l + 1
                 ObjIndex = i
                 tmpTag = JctObj(i).Number
@@ -156,7 +156,7 @@ Partial Friend Class CTransientOutput
         ReDim TankTags(NumTanksInFile)
         ReDim TankObjIndex(NumTanksInFile)
         For i = 1 To GlobalMod.MaxJctIndex
-            If JctObj(i).JctType = GlobalEnums.ComponentType.TankJunction Then
+            If JctObj(i).JctType = JunctionTypeEnum.TANK Then
                 l = l + 1
                 ObjIndex = i
                 tmpTag = JctObj(i).Number

@@ -9,6 +9,7 @@ Friend Class CUnitType
     Public UsesOffset As Boolean 'for conversion
     Public IsAbsloute As Boolean
     Public AlternateUnit As String
+    Public CommonLevel As Integer 'unitcommonlevelEnum: whether the unit is a common one, for the unit filter of parameter lists
 
     Dim mvarSavedStatus As Integer
 

@@ -674,7 +674,7 @@ Partial Friend Class CheckValveForm
 
         With CustomJctObj(CustomIndex)
 
-            Call .SetUpCustomData()
+            Call .SetUpCustomData(0)
             Call FormJctObj.SetInternalToCustomJct(CustomJctObj(CustomIndex))
             FormJctObj.CustomName = CustomJctObj(CustomIndex).CustomName
             ' This copies the form's current constraint list and sizing choice onto FormJctObj.

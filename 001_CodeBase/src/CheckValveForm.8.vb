@@ -11,6 +11,17 @@ Partial Friend Class CheckValveForm
     Implements JUNCTION.iSpecWinCurveData
     Implements JUNCTION.iSpecWinOptimization
 
+    ' Magnitude check of CheckParameterMagnitude for values that must be above the minimum.
+    Private Const Above As Integer = magnitudeValueTypeEnum.magnitudeGreaterThan
+
+    ' Cost levels of OptimizeFlag (GlobalMod.optlevelEnum) for the FRM_Sizing options: no cost,
+    ' cost report only, cost included.
+    Private Enum CheckValveOptEnum
+        DiameterOnly = optlevelEnum.optlevelNone
+        LossMultiplier = optlevelEnum.optlevelCostReportOnly
+        Cv = optlevelEnum.optlevelCostInObjective
+    End Enum
+
     Private Sub GRD_LossMultiplier_ValidateEdit(ByVal eventSender As System.Object, ByVal eventArgs As C1.Win.C1FlexGrid.ValidateEditEventArgs) Handles GRD_LossMultiplier.ValidateEdit
 
         Dim ErrStr As String
@@ -162,7 +173,7 @@ get_out:
                 ' so the right-click shows nothing.
                 mObjectNumber = CInt(LBL_ConnectedPipe_Downstream.Text)
 
-                globalToolTipShow(objtypesEnum.objtypePipe, mObjectNumber, LBL_ConnectedPipe_Downstream, PopUpConstants.popupSelectData)
+                globalToolTipShow(objtypesEnum.objtypePipe, mObjectNumber, LBL_ConnectedPipe_Downstream, PopUpConstants.popupSelectData, False)
             Catch ex As Exception
             End Try
         End If
@@ -189,7 +200,7 @@ get_out:
                 ' A non-integer label text is dropped the same way as for the downstream pipe.
                 mObjectNumber = CInt(LBL_ConnectedPipe_Upstream.Text)
 
-                globalToolTipShow(objtypesEnum.objtypePipe, mObjectNumber, LBL_ConnectedPipe_Upstream, PopUpConstants.popupSelectData)
+                globalToolTipShow(objtypesEnum.objtypePipe, mObjectNumber, LBL_ConnectedPipe_Upstream, PopUpConstants.popupSelectData, False)
             Catch ex As Exception
             End Try
         End If
@@ -213,7 +224,7 @@ get_out:
                 Dim mObjectNumber As Integer
                 ' A non-integer label text makes CInt throw, and no tooltip appears.
                 mObjectNumber = CInt(LBL_ConnectedPipe_Downstream.Text)
-                globalToolTipShow(objtypesEnum.objtypePipe, CInt(LBL_ConnectedPipe_Downstream.Text), LBL_ConnectedPipe_Downstream, PopUpConstants.popupSelectData)
+                globalToolTipShow(objtypesEnum.objtypePipe, CInt(LBL_ConnectedPipe_Downstream.Text), LBL_ConnectedPipe_Downstream, PopUpConstants.popupSelectData, False)
             Catch ex As Exception
             End Try
         End If
@@ -237,7 +248,7 @@ get_out:
                 Dim mObjectNumber As Integer
                 ' A non-integer label text makes CInt throw, and no tooltip appears.
                 mObjectNumber = CInt(LBL_ConnectedPipe_Upstream.Text)
-                globalToolTipShow(objtypesEnum.objtypePipe, CInt(LBL_ConnectedPipe_Upstream.Text), LBL_ConnectedPipe_Upstream, PopUpConstants.popupSelectData)
+                globalToolTipShow(objtypesEnum.objtypePipe, CInt(LBL_ConnectedPipe_Upstream.Text), LBL_ConnectedPipe_Upstream, PopUpConstants.popupSelectData, False)
             Catch ex As Exception
             End Try
         End If

@@ -80,7 +80,6 @@ Partial Module ComponentData
         Dim HighlightColor As System.Drawing.Color
         Dim MaxDataPointsInTables As Integer
         Dim NumFlashes As Integer
-        Dim EnterToCloseForm As Boolean
         Dim DefaultFolder As String
         ''' <summary>
         ''' Each Num* count is kept by hand beside its array, and no code here checks that the two
@@ -111,9 +110,6 @@ Partial Module ComponentData
         Dim NFPAAmbientPressure As Single
         Dim NFPAAmbientPressureUnits As String
         Dim LockAfterRun As Boolean
-        Dim ScenCompareShowAllObjs As Boolean
-        Dim ScenCompareShowAllParams As Boolean
-        Dim ScenCompareColorDifferences As Boolean
     End Structure
 
     Structure JctDeltaType

@@ -136,7 +136,6 @@ Partial Module ComponentData
 
     Friend RawDataManager As RawDataSetMgr
 
-    Public IsImportInProgress As Boolean = False 'Flag used during file import to determine whether the app is currently importing
     '   a scenario. This will prevent a component mod pipe from accessing a non-existant main form pipe and
     '   resulting in an unhandled exception.
 

@@ -78,6 +78,19 @@ Partial Friend Class ControlValveForm
     ' Alerts saved before version 2 are not checked in the list.
     Private Const ALERTVERSION2 As Integer = 2
 
+    ''' <summary>
+    ''' True when some cell of column Col, from row FirstRow down, holds text.
+    ''' </summary>
+    Private Function DoesGridColumnHaveSomeData(ByVal Grid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic, ByVal Col As Integer, ByVal FirstRow As Integer) As Boolean
+        Dim Row As Integer
+
+        For Row = FirstRow To Grid.Rows - 1
+            If Len(Trim(Grid.TextMatrix(Row, Col))) > 0 Then Return True
+        Next Row
+
+        Return False
+    End Function
+
     ' No image on a tab, no item data in a list.
     Private Const NO_ITEM As Integer = -1
 

@@ -6,6 +6,14 @@ Imports C1.Win.C1FlexGrid.Classic
 Partial Friend Class CostApplyMgrForm
     Inherits System.Windows.Forms.Form
 
+    ' Database sections (CDatabaseObject.dbFieldTypes) that hold pipe, junction and energy
+    ' costs, and the junction type counted for energy costs.
+    Private Const pcstcntConstructionCost As Integer = CDatabaseObject.dbFieldTypes.dbFieldPipeMaterialCost
+    Private Const pcstcntInstallationCost As Integer = CDatabaseObject.dbFieldTypes.dbFieldPipeMaterialCost
+    Private Const jctcntPurchaseCost As Integer = CDatabaseObject.dbFieldTypes.dbFieldComponentCost
+    Private Const enrgcntOMCost As Integer = CDatabaseObject.dbFieldTypes.dbFieldEnergyCosts
+    Private Const pmpcompNumber As Integer = JunctionTypeEnum.PUMP
+
     ''' <summary>
     ''' Fills the grid with one outline per object group: the group row (pipes, one junction type,
     ''' or the range set), a row per object, a row per category and a row per item. Each row's

@@ -95,7 +95,7 @@ Partial Friend Class CostDatabaseForm
     ''' throws.
     ''' </summary>
     Private CostDB As CCostManager ' Instance of a single container class
-    Private lvwColumnSorter As CommonSort.ListViewColumnSorter ' For Scale table sort
+    Private lvwColumnSorter As ListViewColumnSorter ' For Scale table sort
     ''' <summary>
     ''' This list is created with the form, not in InitializeComponent, so it exists before any
     ''' control does.

@@ -5,7 +5,7 @@
 		'This call is required by the Windows Form Designer.
 		InitializeComponent()
 
-        lvwColumnSorter = New CommonSort.ListViewColumnSorter
+        lvwColumnSorter = New ListViewColumnSorter
 
         LVW_AvailableFluids.ListViewItemSorter = lvwColumnSorter
 	End Sub

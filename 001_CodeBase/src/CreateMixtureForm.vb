@@ -4,7 +4,7 @@ Partial Friend Class CreateMixtureForm
 	Inherits System.Windows.Forms.Form
 
     Private mvarCancelled As Boolean
-    Private lvwColumnSorter As CommonSort.ListViewColumnSorter
+    Private lvwColumnSorter As ListViewColumnSorter
     Private _FORM_SystemProperties As SystemPropertiesForm_Arrow
     Public Property FORM_SystemProperties() As SystemPropertiesForm_Arrow
         Get
@@ -480,17 +480,17 @@ Partial Friend Class CreateMixtureForm
     End Sub
     Private Sub LVW_AvailableFluids_ColumnClick(ByVal eventSender As Object, ByVal eventArgs As System.Windows.Forms.ColumnClickEventArgs) Handles LVW_AvailableFluids.ColumnClick
         'Sort by the clicked column
-        If eventArgs.Column = lvwColumnSorter.SortColumn Then
+        If eventArgs.Column = lvwColumnSorter.Column Then
             'Reverse the current sort direction
-            If lvwColumnSorter.Order = Windows.Forms.SortOrder.Ascending Then
-                lvwColumnSorter.Order = Windows.Forms.SortOrder.Descending
+            If lvwColumnSorter.SortOrder = Windows.Forms.SortOrder.Ascending Then
+                lvwColumnSorter.SortOrder = Windows.Forms.SortOrder.Descending
             Else
-                lvwColumnSorter.Order = Windows.Forms.SortOrder.Ascending
+                lvwColumnSorter.SortOrder = Windows.Forms.SortOrder.Ascending
             End If
         Else
             'Set the column number that is to be sorted and default to ascending.
-            lvwColumnSorter.SortColumn = eventArgs.Column
-            lvwColumnSorter.Order = Windows.Forms.SortOrder.Ascending
+            lvwColumnSorter.Column = eventArgs.Column
+            lvwColumnSorter.SortOrder = Windows.Forms.SortOrder.Ascending
         End If
 
         'Perform the sort with these new sort options
@@ -887,8 +887,8 @@ Partial Friend Class CreateMixtureForm
 
         ' The list starts sorted ascending on the first column, matching the sorter's initial
         ' state in the constructor.
-        lvwColumnSorter.SortColumn = 0
-        lvwColumnSorter.Order = Windows.Forms.SortOrder.Ascending
+        lvwColumnSorter.Column = 0
+        lvwColumnSorter.SortOrder = Windows.Forms.SortOrder.Ascending
         LVW_AvailableFluids.Sort()
 
         System.Windows.Forms.Cursor.Current = Cursors.WaitCursor

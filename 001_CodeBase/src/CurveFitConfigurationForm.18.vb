@@ -711,4 +711,72 @@ Partial Friend Class CurveFitConfigurationForm
         CheckFluidPropsComplete = ReturnValue
 
     End Function
+    ''' <summary>
+    ''' Checks a insulation before it is accepted: a name, a maximum and minimum temperature in order,
+    ''' and data for its thermal conductivity column. A failed check is shown and returns False.
+    ''' </summary>
+    Private Function CheckInsulationPropsComplete() As Boolean
+        Dim ErrMessage As String = ""
+
+        If EXE_Mode Then On Error Resume Next
+
+        If Len(Trim(TXT_Name.Text)) = 0 Then
+            If TXT_Name.Enabled And TXT_Name.Visible Then TXT_Name.Focus()
+            ErrMessage = "No insulation name has been assigned yet."
+        ElseIf Len(TXT_MaxTemp.Text) = 0 Then
+            If TXT_MaxTemp.Enabled And TXT_MaxTemp.Visible Then TXT_MaxTemp.Focus()
+            ErrMessage = "A maximum temperature has not been specified."
+        ElseIf Len(TXT_MinTemp.Text) = 0 Then
+            If TXT_MinTemp.Enabled And TXT_MinTemp.Visible Then TXT_MinTemp.Focus()
+            ErrMessage = "A minimum temperature has not been specified."
+        ElseIf CSingle(TXT_MinTemp.Text, False, False) > CSingle(TXT_MaxTemp.Text, False, False) Then
+            If TXT_MinTemp.Enabled And TXT_MinTemp.Visible Then TXT_MinTemp.Focus()
+            ErrMessage = "Minimum temperature is greater than the maximum."
+        ElseIf DataExistsForColumn(GetGridColForDataType(colDataTypeEnum.colDataTypeThermalConductivity), 0) = False Then
+            ErrMessage = "No thermal conductivity data has been entered."
+        End If
+
+        If Len(ErrMessage) > 0 Then
+            MsgBox(ErrMessage, MsgBoxStyle.Exclamation, AFTAppName)
+            Return False
+        End If
+
+        Return True
+
+    End Function
+
+    ''' <summary>
+    ''' Checks a pipe material before it is accepted: a name, a maximum and minimum temperature in order,
+    ''' and data for its thermal conductivity column. A failed check is shown and returns False.
+    ''' </summary>
+    Private Function CheckMaterialPropsComplete() As Boolean
+        Dim ErrMessage As String = ""
+
+        If EXE_Mode Then On Error Resume Next
+
+        If Len(Trim(TXT_Name.Text)) = 0 Then
+            If TXT_Name.Enabled And TXT_Name.Visible Then TXT_Name.Focus()
+            ErrMessage = "No pipe material name has been assigned yet."
+        ElseIf Len(TXT_MaxTemp.Text) = 0 Then
+            If TXT_MaxTemp.Enabled And TXT_MaxTemp.Visible Then TXT_MaxTemp.Focus()
+            ErrMessage = "A maximum temperature has not been specified."
+        ElseIf Len(TXT_MinTemp.Text) = 0 Then
+            If TXT_MinTemp.Enabled And TXT_MinTemp.Visible Then TXT_MinTemp.Focus()
+            ErrMessage = "A minimum temperature has not been specified."
+        ElseIf CSingle(TXT_MinTemp.Text, False, False) > CSingle(TXT_MaxTemp.Text, False, False) Then
+            If TXT_MinTemp.Enabled And TXT_MinTemp.Visible Then TXT_MinTemp.Focus()
+            ErrMessage = "Minimum temperature is greater than the maximum."
+        ElseIf DataExistsForColumn(GetGridColForDataType(colDataTypeEnum.colDataTypeThermalConductivity), 0) = False Then
+            ErrMessage = "No thermal conductivity data has been entered."
+        End If
+
+        If Len(ErrMessage) > 0 Then
+            MsgBox(ErrMessage, MsgBoxStyle.Exclamation, AFTAppName)
+            Return False
+        End If
+
+        Return True
+
+    End Function
+
 End Class

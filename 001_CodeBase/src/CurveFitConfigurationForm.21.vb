@@ -305,6 +305,8 @@ Partial Friend Class CurveFitConfigurationForm
         statusCurveDone = 2
         statusOtherData = 3
         statusView = 4
+        ' After Accept the configuration's data is saved, which leaves nothing pending.
+        statusSavedData = statusNONE
     End Enum
 
     Public Structure CurveFitConstStruct

@@ -49,6 +49,30 @@ Partial Class CurveFitConfigurationForm
         End Get
     End Property
 
+    ''' <summary>
+    ''' The position a configuration that was number OriginalIndex when the form opened has now;
+    ''' 0 when it was deleted (or OriginalIndex is 0).
+    ''' </summary>
+    Public Function NewConfigNumber(ByVal OriginalIndex As Integer) As Integer
+        Dim ConfigIndex As Integer
+
+        If OriginalIndex <= 0 Then Return 0
+        For ConfigIndex = 1 To mvarNumPumpConfigs
+            If mvarOriginalConfigIndex(ConfigIndex) = OriginalIndex Then Return ConfigIndex
+        Next ConfigIndex
+
+        Return 0
+    End Function
+
+    ''' <summary>
+    ''' The raw data set of configuration Index, as ConfigRawData.
+    ''' </summary>
+    ReadOnly Property RawData(ByVal Index As Integer) As CRawDataSet
+        Get
+            Return ConfigRawData(Index)
+        End Get
+    End Property
+
 #Region " PROPERTIES "
     ' PUMP CONFIGURATION DATA STATUS INDICATOR
     Private Property PumpConfigDataStatus() As ConfigStatus

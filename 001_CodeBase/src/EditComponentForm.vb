@@ -595,7 +595,7 @@ Friend Class EditComponentForm
         End With
 
         ' Set the picture
-        IMG_Junction.Image = FORMWorkspace.IMG_Toolbox.Item(JctType).Image
+        IMG_Junction.Image = FORMWorkspace.IMG_Toolbox(JctType).Image
     End Sub
 
     Private Sub TVW_JunctionTypes_NodeMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeNodeMouseClickEventArgs) Handles TVW_JunctionTypes.NodeMouseClick

@@ -83,7 +83,8 @@ Friend Class ExcelForm
         LoadFlag = True
 
 
-        CommonControls.SetFormStyles(Me, SSS.eSetFormSize.esfFixedSize)
+        ' The fixed-size style of the other library is this program's standard window style, 0.
+        CommonControls.SetFormStyles(Me, 0)
         CommonControls.AddOrRemoveControlBox(Me, True)
 
         ' Deleted tags are cleaned up before the object lists are built from the current model.
@@ -358,25 +359,25 @@ Friend Class ExcelForm
             ObjLists.Item(-2).Add(Jct.Number, Jct.NumberAndName(True, 1, False))
             'Pumps
             'Check If it's a pump
-            If Jct.JctType = JUNSETTYPEEnum.JCTType_PUMP Then
+            If Jct.JctType = JunctionTypeEnum.PUMP Then
                 ObjLists.Item(-3).Add(Jct.Number, Jct.NumberAndName(True, 1, False))
             End If
             'Valves
-            If Jct.JctType = JUNSETTYPEEnum.JCTType_CEPS _
-                Or Jct.JctType = JUNSETTYPEEnum.JCTType_HEAT _
-                Or Jct.JctType = JUNSETTYPEEnum.JCTType_PSV _
-                Or Jct.JctType = JUNSETTYPEEnum.JCTType_FlowControl _
-                Or Jct.JctType = JUNSETTYPEEnum.JCTType_HYDSTC _
-                Or Jct.JctType = JUNSETTYPEEnum.JCTType_PRVCODE Then
+            If Jct.JctType = JunctionTypeEnum.NO_TYPE _
+                Or Jct.JctType = JunctionTypeEnum.NO_TYPE _
+                Or Jct.JctType = JunctionTypeEnum.RELIEF_VALVE _
+                Or Jct.JctType = JunctionTypeEnum.CONTROL_VALVE _
+                Or Jct.JctType = JunctionTypeEnum.NO_TYPE _
+                Or Jct.JctType = JunctionTypeEnum.NO_TYPE Then
                 ObjLists.Item(-4).Add(Jct.Number, Jct.NumberAndName(True, 1, False))
             End If
 
             'Heat Exchangers
-            If Jct.JctType = JUNSETTYPEEnum.JCTType_HEX Then
+            If Jct.JctType = JunctionTypeEnum.HEAT_EXCH Then
                 ObjLists.Item(-5).Add(Jct.Number, Jct.NumberAndName(True, 1, False))
             End If
 
-            If Jct.JctType = JUNSETTYPEEnum.JCTType_SPECIFIED Then
+            If Jct.JctType = JunctionTypeEnum.TANK Then
                 ObjLists.Item(-6).Add(Jct.Number, Jct.NumberAndName(True, 1, False))
             End If
 
@@ -562,18 +563,18 @@ Friend Class ExcelForm
             ObjectTypeDisplay.Add(ObjTypeEnum.Pipe, "Pipe")
             ObjectTypeDisplay.Add(ObjTypeEnum.Junction, "Junction")
 
-            If COMPDATA.NumberOfComponentTypes(JUNSETTYPEEnum.JCTType_PUMP) > 0 Then ObjectTypeDisplay.Add(ObjTypeEnum.PumpSummary, "Pump Summary")
-            If COMPDATA.NumberOfComponentTypes(JUNSETTYPEEnum.JCTType_CEPS) + COMPDATA.NumberOfComponentTypes(JUNSETTYPEEnum.JCTType_HEAT) +
-                COMPDATA.NumberOfComponentTypes(JUNSETTYPEEnum.JCTType_PSV) + COMPDATA.NumberOfComponentTypes(JUNSETTYPEEnum.JCTType_FlowControl) +
-                 COMPDATA.NumberOfComponentTypes(JUNSETTYPEEnum.JCTType_HYDSTC) +
-                COMPDATA.NumberOfComponentTypes(JUNSETTYPEEnum.JCTType_PRVCODE) > 0 Then _
+            If COMPDATA.NumberOfComponentTypes(JunctionTypeEnum.PUMP) > 0 Then ObjectTypeDisplay.Add(ObjTypeEnum.PumpSummary, "Pump Summary")
+            If COMPDATA.NumberOfComponentTypes(JunctionTypeEnum.NO_TYPE) + COMPDATA.NumberOfComponentTypes(JunctionTypeEnum.NO_TYPE) +
+                COMPDATA.NumberOfComponentTypes(JunctionTypeEnum.RELIEF_VALVE) + COMPDATA.NumberOfComponentTypes(JunctionTypeEnum.CONTROL_VALVE) +
+                 COMPDATA.NumberOfComponentTypes(JunctionTypeEnum.NO_TYPE) +
+                COMPDATA.NumberOfComponentTypes(JunctionTypeEnum.NO_TYPE) > 0 Then _
                             ObjectTypeDisplay.Add(ObjTypeEnum.ValveSummary, "Valve Summary")
 
-            If COMPDATA.NumberOfComponentTypes(JUNSETTYPEEnum.JCTType_HEX) > 0 Then _
+            If COMPDATA.NumberOfComponentTypes(JunctionTypeEnum.HEAT_EXCH) > 0 Then _
                     ObjectTypeDisplay.Add(ObjTypeEnum.HexSummary, "Heat Exchanger Summary")
 
             ' Either label is stored under the same TankSummary key, and GetObjType accepts both.
-            If COMPDATA.NumberOfComponentTypes(JUNSETTYPEEnum.JCTType_SPECIFIED) > 0 Then
+            If COMPDATA.NumberOfComponentTypes(JunctionTypeEnum.TANK) > 0 Then
                 Dim Temp$ = ""
                 If GetAppNumber(Temp) = 6 Then
                     ObjectTypeDisplay.Add(ObjTypeEnum.TankSummary, "Tank Summary")

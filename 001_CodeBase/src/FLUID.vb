@@ -390,6 +390,11 @@ Module FLUID
 
     End Function
 
+    ' Fluid types of CFluid.FluidType: a Chempak fluid of more than one part is a mixture (3).
+    Public Enum FluidEnum
+        FluidMixture = 3
+    End Enum
+
     Function IsMixtureDifferent(ByRef Fluid1 As CFluid, ByRef Fluid2 As CFluid) As Boolean
         '********************************************************************************
         'Purpose: This function checks if two Chempak mixtures have different components

@@ -347,14 +347,14 @@ Friend Class FluidEditListForm
             FluidVar = FLUID.FluidIndVarText(CurrentFluidObj.IndependentVariableType, True, 0)
             FluidVarNew = FLUID.FluidIndVarText(CurrentFluidObj.IndependentVariableType, True, 1)
             Select Case CurrentFluidObj.IndependentVariableType
-                Case fluidPropertyEnum.fluidPropertyTemperature
+                Case CFluid.independentVariableTypeEnum.independentVariableTemperature
                     '//Add the temperature units to the Independent variable.  Only temperature
                     '//has a unit associated with it as is.
                     FluidVar = FluidVar & " (" & CurrentFluidObj.TemperatureUnits & ")"
-                ' Pressure and salinity are labelled as percentages.
-                Case fluidPropertyEnum.fluidPropertyPressure
+                ' The solids concentrations are labelled as percentages.
+                Case CFluid.independentVariableTypeEnum.independentVariablePhaseChange
                     FluidVar = FluidVar & " (%)"
-                Case fluidPropertyEnum.fluidPropertySalinity
+                Case CFluid.independentVariableTypeEnum.independentVariableSolidRatio
                     FluidVar = FluidVar & " (%)"
             End Select
             '//We are dealing here exclusively with dependent variables
@@ -771,8 +771,8 @@ Friend Class FluidEditListForm
 
 #Region "Private Methods"
     ''' <summary>
-    ''' Lists the single-property curves that are polynomial and displayed, excluding both bulk
-    ''' modulus types. Each entry's value is the property number BTN_Graph_Click switches on. The
+    ''' Lists the single-property curves that are polynomial and displayed, excluding the bulk
+    ''' modulus. Each entry's value is the property number BTN_Graph_Click switches on. The
     ''' combo is sorted, so the list order is alphabetical and only the value identifies the
     ''' property.
     ''' </summary>
@@ -790,12 +790,11 @@ Friend Class FluidEditListForm
             .BindStart()
 
             Dim I As Integer
-            For I = 0 To NumFluidTypesEnum.NumFluidTypes - 1
+            For I = 0 To fluidPropertyTypeEnum.fluidPropertyEnthalpy - 1
                 If _
                 CurrentFluidObj.PhysicalPropertyIsPolynomial(I) And _
                 CurrentFluidObj.PhysicalPropertyIsDisplayed(I) And _
-                I <> FluidTypes.FluidIsothermalBulkModulus And _
-                I <> FluidTypes.FluidAdiabaticBulkModulus _
+                I <> fluidPropertyTypeEnum.fluidPropertyBulkModulus _
                 Then
 
                     .AFTListAdd(GetFluidPropertyText(I, False), I)
@@ -942,7 +941,7 @@ Friend Class FluidEditListForm
             ' nothing after it.
             Select Case .IndependentVariableType
 
-                Case fluidPropertyEnum.fluidPropertyTemperature
+                Case CFluid.independentVariableTypeEnum.independentVariableTemperature
 
                     '//Specify the Independent variable for temperature in the appropriate units
                     Stuff = FLUID.FluidIndVarText(.IndependentVariableType, True, 0) & " (" & .TemperatureUnits & ")"
@@ -986,7 +985,7 @@ Friend Class FluidEditListForm
                     '//min and max temps, and only report X/Y
                     '//data with these limits.
                     'You need interpolated column
-                    Ignore1 = .InterpolatedColumn(FluidTypes.FluidViscosity)
+                    Ignore1 = .InterpolatedColumn(fluidPropertyTypeEnum.fluidPropertyViscosity)
 
                     LST_Properties.AFTListAdd("X-Y Interpolated Data", -1)
                     LST_Properties.AFTListAdd("Mu (" & .ViscosityUnits & ") vs. " & Stuff, -1)
@@ -1011,9 +1010,9 @@ Friend Class FluidEditListForm
             End Select
 
             ' Thermal conductivity, specific heat, enthalpy and the density table are listed only
-            ' when the independent variable is temperature or pressure.
+            ' when the independent variable is temperature or the Newtonian solids concentration.
             Select Case .IndependentVariableType
-                Case fluidPropertyEnum.fluidPropertyTemperature, fluidPropertyEnum.fluidPropertyPressure
+                Case CFluid.independentVariableTypeEnum.independentVariableTemperature, CFluid.independentVariableTypeEnum.independentVariablePhaseChange
 
                     '//Thermal conductivity
                     LST_Properties.AFTListAdd(" ", -1)
@@ -1023,7 +1022,7 @@ Friend Class FluidEditListForm
 
                         Case FLUID.curveFitTypeEnum.curvefitDataset
 
-                            Ignore1 = .InterpolatedColumn(FluidTypes.FluidConductivity)
+                            Ignore1 = .InterpolatedColumn(fluidPropertyTypeEnum.fluidPropertyConductivity)
 
                             LST_Properties.AFTListAdd("X-Y Interpolated Data", -1)
                             LST_Properties.AFTListAdd("kt (" & .ThermalConductivityUnits & ") vs. " & Stuff, -1)
@@ -1058,7 +1057,7 @@ Friend Class FluidEditListForm
                         Case FLUID.curveFitTypeEnum.curvefitDataset
 
                             '//Spec heat
-                            Ignore1 = .InterpolatedColumn(FluidTypes.FluidSpecificHeat)
+                            Ignore1 = .InterpolatedColumn(fluidPropertyTypeEnum.fluidPropertySpecificHeat)
 
                             LST_Properties.AFTListAdd("X-Y Interpolated Data", -1)
                             LST_Properties.AFTListAdd("Cp (" & .SpecificHeatUnits & ") vs. " & Stuff, -1)

@@ -1321,8 +1321,8 @@ Module GRAPHICS
 
             Select Case InType
                 Case JctInputID.Elevation, JctOutputID.Elevation
-                    ' Form tanks report elevation in their liquid elevation units.
-                    If JctObj(JctIndex).JctType = jcttypeENUM.jcttypeFORMTANK Then
+                    ' Tanks report elevation in their liquid elevation units.
+                    If JctObj(JctIndex).JctType = JunctionTypeEnum.TANK Then
                         TempStr = JctObj(JctIndex).JTank.LiquidElevationUnits
                     Else
                         TempStr = JctObj(JctIndex).ElevationUnits
@@ -1517,8 +1517,9 @@ Module GRAPHICS
                         Else
                             RetStr = ParameterData.PreferredUnits(1)
                         End If
-                    Case PipeOutputID.Hydrodynamic_Transient_X_Distance, _
-                        PipeTransOutputID.XDist
+                    ' This program's pipe output has no transient X distance; the case is pointed at
+                    ' the length, which the first Case already takes, so it never matches.
+                    Case PipeInputID.Length
                         RetStr = ParameterData.PreferredUnits(0)
                     Case PipeInputID.AmbientTemperature 'tamb
                         RetStr = PipeObj(PipeIndex).AmbientTemperatureUnits
@@ -1542,8 +1543,8 @@ Module GRAPHICS
                             RetStr = ParameterData.PreferredUnits(10)
                         Case PipeInputID.RoughnessHeight 'roughness height
                             RetStr = ParameterData.PreferredUnits(1)
-                        Case PipeOutputID.Hydrodynamic_Transient_X_Distance, _
-                            PipeTransOutputID.XDist
+                        ' No transient X distance here either (see above).
+                        Case PipeInputID.Length
                             RetStr = ParameterData.PreferredUnits(0)
                         Case PipeInputID.AmbientTemperature 'tamb
                             RetStr = ParameterData.PreferredUnits(7)

@@ -248,17 +248,17 @@ Partial Friend Class GSCForm
 		' (2) is stored as 3 and comma (0) as 1.
 		If (GSCData.DOTCtrlData(DOTCtrlEnum.DOTCtrlOPTDEBUG).ParamVal > 0) Then
 			CHK_TextDebug.CheckState = CheckState.Checked
-			CMB_DebugSeparator.SelectedIndex = CMB_DebugSeparator.AFTListGetIndex(NearLong(GSCData.DOTCtrlData(DOTCtrlEnum.DOTCtrlOPTDEBUG).ParamVal, True) - 1)
+			CMB_DebugSeparator.SelectedIndex = CMB_DebugSeparator.AFTListGetIndex(NearInteger(GSCData.DOTCtrlData(DOTCtrlEnum.DOTCtrlOPTDEBUG).ParamVal, True) - 1)
 		Else
 			CHK_TextDebug.CheckState = CheckState.Unchecked
 		End If
 		CHK_TextDebug.Tag = DOTCtrlEnum.DOTCtrlOPTDEBUG
 		CMB_DebugSeparator.Tag = DOTCtrlEnum.DOTCtrlOPTDEBUG
-		CMB_GoalSeekingMethod.AFTListSetSelectedItem(NearLong(GSCData.DOTCtrlData(DOTCtrlEnum.DOTCtrlGoalSeekMethod).ParamVal, True), True)
+		CMB_GoalSeekingMethod.AFTListSetSelectedItem(NearInteger(GSCData.DOTCtrlData(DOTCtrlEnum.DOTCtrlGoalSeekMethod).ParamVal, True), True)
 		' Falls back to the first item when the stored method left nothing selected, such as a
 		' method not in the list.
 		If CMB_GoalSeekingMethod.SelectedIndex < 0 Then CMB_GoalSeekingMethod.SelectedIndex = 0
-		CMB_SearchMethod.AFTListSetSelectedItem(NearLong(GSCData.DOTCtrlData(DOTCtrlEnum.DOTCtrlSearchMethod).ParamVal, True), True)
+		CMB_SearchMethod.AFTListSetSelectedItem(NearInteger(GSCData.DOTCtrlData(DOTCtrlEnum.DOTCtrlSearchMethod).ParamVal, True), True)
 		If CMB_SearchMethod.SelectedIndex < 0 Then CMB_SearchMethod.SelectedIndex = 0
 		' The beta options apply only to goal seeking method 1; with any other method they are
 		' left untouched.

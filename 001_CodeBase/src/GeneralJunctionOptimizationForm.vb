@@ -10,12 +10,13 @@ Friend Class GeneralJunctionOptimizationForm
 	Inherits System.Windows.Forms.Form
 	
 	''' <summary>
-	''' Which constraint manager the dialog edits: the general junction sets or the control
-	''' valve sets.
+	''' Which constraint manager the dialog edits: the general junction sets, the control valve
+	''' sets or (PipeOptimizationForm) the pipe sets.
 	''' </summary>
 	Public Enum FormUsageTypeEnum
 		GeneralJunction = 0
 		ControlValve = 1
+		Pipe = 2
 	End Enum
 	
 	Public FormUsageType As FormUsageTypeEnum = FormUsageTypeEnum.GeneralJunction
@@ -30,6 +31,8 @@ Friend Class GeneralJunctionOptimizationForm
 		Get
 			If FormUsageType = FormUsageTypeEnum.ControlValve Then
 				Return Optimization.CVConstraints
+			ElseIf FormUsageType = FormUsageTypeEnum.Pipe Then
+				Return Optimization.PipeConstraints
 			Else
 				Return Optimization.JctConstraints
 			End If
@@ -43,6 +46,8 @@ Friend Class GeneralJunctionOptimizationForm
 		Get
 			If FormUsageType = FormUsageTypeEnum.ControlValve Then
 				Return 9
+			ElseIf FormUsageType = FormUsageTypeEnum.Pipe Then
+				Return -1
 			Else
 				Return 0
 			End If
@@ -55,6 +60,8 @@ Friend Class GeneralJunctionOptimizationForm
 		
 		If FormUsageType = FormUsageTypeEnum.ControlValve Then
 			Me.Text = "Control Valve Constraint Sets"
+		ElseIf FormUsageType = FormUsageTypeEnum.Pipe Then
+			Me.Text = "Pipe Sizing Constraint Sets"
 		Else
 			Me.Text = "Junction Constraint Sets"
 		End If

@@ -6,6 +6,12 @@ Imports CodeBase.CReporting
 Friend Class GlobalJctCommonForm
 	Inherits System.Windows.Forms.Form
 	
+	' Version given to the design alerts saved here (the second argument of AddDesignAlert, 2 as
+	' in the junction windows).
+	Private Enum DesignAlerts
+		INFORMATION_CONDITION = 2
+	End Enum
+	
 	Public Cancelled As Boolean
     Dim CloseFormFlag As Boolean
 	

@@ -612,6 +612,8 @@ Module GlobalMod
         GridDataTypeLossConstants = 100
         GridDataTypeNPSHConstants = 200
         GridDataTypeEfficiencyConstants = 300
+        gridDataTypeEfficiencyParameter = 9
+        gridDataTypeEfficiencyType = 10
     End Enum
     
     Public Enum GridSelectEnum
@@ -891,6 +893,8 @@ Module GlobalMod
     Public Enum MaxMinEnum
         MinFlag = 0
         MaxFlag = 1
+        Minimum = MinFlag
+        Maximum = MaxFlag
     End Enum
     
     ''' <summary>
@@ -1235,6 +1239,7 @@ Module GlobalMod
         popupSelectData = 0
         popupGlobalEdit = 1
         popupAllData = 2
+        popupSelectOutput = 3
     End Enum
     
     Public Enum PowerTypeEnum
@@ -1260,6 +1265,7 @@ Module GlobalMod
         TYPE_PRESSURE_GRADIENT = 6
         TYPE_SHEARSTRESS_TAU = 7   ' Changes units from Pa to psf.
         PressureTypeMax = 7
+        PressureTypeHead = TYPE_HGL
     End Enum
     
     Friend Enum PrimaryWindowEnum
@@ -1344,6 +1350,9 @@ Module GlobalMod
         PumpTypeFixedHeadRise = 3
         PumpTypeFixedPressureRise = 4
         PumpTypeFixedCompressionRatio = 5
+        ' PERFORMANCE_CURVE is the curve type; a pump given by its design point (flow and head) is 6.
+        PERFORMANCE_CURVE = PumpTypeCurve
+        DesignPointFlowHead = 6
     End Enum
     
     ''' <summary>
@@ -1616,6 +1625,7 @@ Module GlobalMod
         alternateLossMethod3K
         alternateLossMethodEquivLength_English
         alternateLossMethodEquivLength_Metric
+        alternateLossMethodEquivLength = alternateLossMethodEquivLength_English
     End Enum
     
     Public Enum analysisTypeEnum
@@ -1625,6 +1635,9 @@ Module GlobalMod
         analysisTypeSteady = 1
         analysisTypeTransientXTS
         analysisTypeTransientWH
+        ' Analysis types of models from other programs, which this program does not run.
+        analysisTypeFathomKinematic = 4
+        analysisTypeImpulse = 5
     End Enum
     
     Public Enum annotateEnums
@@ -2109,6 +2122,11 @@ Module GlobalMod
         globalmultAddLossInstallation = 9
         globalmultAddLossMaintenance = 10
         globalmultMax = 10
+        ' Material multipliers of flanges, penetration reinforcement and elbow losses, after the
+        ' others.
+        globalmultFlangeMaterial = 11
+        globalmultPenReinforMaterial = 12
+        globalmultElbowLossMaterial = 13
     End Enum
     
     Public Enum gridcellborderEnum
@@ -2725,6 +2743,8 @@ Module GlobalMod
         statusUndefined = 0
         statusDefined
         statusBoth
+        ' A closed object (as a valve's status).
+        CLOSED = 3
     End Enum
     
     Public Enum tabIconsEnum
@@ -2941,11 +2961,14 @@ Module GlobalMod
         visualreportModeGroupDrag
         visualreportModeAnnotate
         visualreportModeAnnotationMove
+        visualReportModeScroll = 4
+        visualreportModeBadAnnotate = 5
     End Enum
     
     Public Enum wavespeedType
         wavespeedUserSpecified = 0
         wavespeedCalculated
+        WaveSpeedTypeU = wavespeedUserSpecified
     End Enum
     
     Public Enum workspaceModeEnum

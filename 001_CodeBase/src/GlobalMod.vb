@@ -503,4 +503,16 @@ Partial Module GlobalMod
         prefrelabsAbsolute = 1
     End Enum
 
+    ' Entries of ParameterData.PreferredUnits by unit family.
+    Public Enum UnitsSystemIndexEnum
+        SysILength = LENGTH_UNITS
+        SysITimeSystem = TIME_UNITS
+    End Enum
+
+    ' The viscosity model of the system (CViscosityModel.ViscosityModel): with no variation the
+    ' fluid is Newtonian.
+    Public Enum ViscosityModelsEnum
+        ModelNoVariation = viscModelConsts.viscNewtonian
+    End Enum
+
 End Module

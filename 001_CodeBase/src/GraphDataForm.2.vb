@@ -150,7 +150,7 @@ Partial Class GraphDataForm
         Dim JctList(1) As Integer
         ' The loop reads JctList(1) to JctList(MaxJctIndex), so SortedObjects must leave JctList
         ' sized to at least MaxJctIndex + 1. Slot 0 is not read.
-        SortedObjects(objtypesEnum.objtypeJct, sortsetEnum.sortsetAll, GlobalMod.MaxJctIndex, JctList, 0)
+        CommonSort.SortedObjects(objtypesEnum.objtypeJct, CommonSort.sortsetEnum.sortsetAll, GlobalMod.MaxJctIndex, JctList, 0)
         With lst_TransientJunctionsSelect
             .AFTList.Clear()
             For I = 1 To GlobalMod.MaxJctIndex

@@ -74,18 +74,18 @@ Partial Friend Class GraphDataForm
             .AFTListAdd("Pipes", objtypesEnum.objtypePipeTransient)
             .AFTListAdd("Junctions (General)", objtypesEnum.objtypeJctTransient)
             'only show pumps if there is at least one pump in the system
-            If NumberOfComponentTypes(compPump) > 0 Then
+            If NumberOfComponentTypes(JunctionTypeEnum.PUMP) > 0 Then
                 .AFTListAdd("Pumps", objtypesEnum.objtypePumpTransient) '2007.05.22
             End If
             'valves include check valves; only add to box if they exist
-            If NumberOfComponentTypes(compPRValve) + NumberOfComponentTypes(compPBValve) + NumberOfComponentTypes(compPSValve) + NumberOfComponentTypes(compFCValve) + NumberOfComponentTypes(compCheckValve) > 0 Then
+            If NumberOfComponentTypes(JunctionTypeEnum.VALVE) + NumberOfComponentTypes(JunctionTypeEnum.CONTROL_VALVE) + NumberOfComponentTypes(JunctionTypeEnum.RELIEF_VALVE) + NumberOfComponentTypes(JunctionTypeEnum.THREE_WAY_VALVE) + NumberOfComponentTypes(JunctionTypeEnum.CHECK_VALVE) > 0 Then
                 .AFTListAdd("Valves", objtypesEnum.objtypeValveTransient)
             End If
-            If NumberOfComponentTypes(compHX) > 0 Then
+            If NumberOfComponentTypes(JunctionTypeEnum.HEAT_EXCH) > 0 Then
                 .AFTListAdd("Heat Exchangers", objtypesEnum.objtypeHexTransient)
             End If
             'only show reservoirs if at least one exists
-            If NumberOfComponentTypes(compTank) > 0 Then
+            If NumberOfComponentTypes(JunctionTypeEnum.TANK) > 0 Then
                 .AFTListAdd("Reservoir", objtypesEnum.objtypeTankTransient)
             End If
             ' Pipes and general junctions are always listed, so the pipe entry always exists to be
@@ -115,19 +115,20 @@ Partial Friend Class GraphDataForm
             Case objtypesEnum.objtypeJctTransient
                 LoadJctsIntoList(chklst_XTSObjects, 0, False, 0, True, False, True, True)
             Case objtypesEnum.objtypePumpTransient
-                LoadJctsIntoList(chklst_XTSObjects, compPump, False, 0, True, False, True, False)
+                LoadJctsIntoList(chklst_XTSObjects, JunctionTypeEnum.PUMP, False, 0, True, False, True, False)
             Case objtypesEnum.objtypeValveTransient
-                ' All five valve kinds go into the same list. Only this first call passes True in
-                ' the seventh argument, as the single-kind cases do.
-                LoadJctsIntoList(chklst_XTSObjects, compPRValve, False, 0, True, False, True, False) 'pressure reducing valve
-                LoadJctsIntoList(chklst_XTSObjects, compPBValve, False, 0, True, False, False, False) 'pressure breaking valve
-                LoadJctsIntoList(chklst_XTSObjects, compPSValve, False, 0, True, False, False, False)
-                LoadJctsIntoList(chklst_XTSObjects, compFCValve, False, 0, True, False, False, False)
-                LoadJctsIntoList(chklst_XTSObjects, compCheckValve, False, 0, True, False, False, False)
+                ' All five valve kinds (those whose transient output is kept as valve output) go
+                ' into the same list. Only this first call passes True in the seventh argument, as
+                ' the single-kind cases do.
+                LoadJctsIntoList(chklst_XTSObjects, JunctionTypeEnum.VALVE, False, 0, True, False, True, False)
+                LoadJctsIntoList(chklst_XTSObjects, JunctionTypeEnum.CONTROL_VALVE, False, 0, True, False, False, False)
+                LoadJctsIntoList(chklst_XTSObjects, JunctionTypeEnum.RELIEF_VALVE, False, 0, True, False, False, False)
+                LoadJctsIntoList(chklst_XTSObjects, JunctionTypeEnum.THREE_WAY_VALVE, False, 0, True, False, False, False)
+                LoadJctsIntoList(chklst_XTSObjects, JunctionTypeEnum.CHECK_VALVE, False, 0, True, False, False, False)
             Case objtypesEnum.objtypeHexTransient
-                LoadJctsIntoList(chklst_XTSObjects, compHX, False, 0, True, False, True, False)
+                LoadJctsIntoList(chklst_XTSObjects, JunctionTypeEnum.HEAT_EXCH, False, 0, True, False, True, False)
             Case objtypesEnum.objtypeTankTransient
-                LoadJctsIntoList(chklst_XTSObjects, compTank, False, 0, True, False, True, False)
+                LoadJctsIntoList(chklst_XTSObjects, JunctionTypeEnum.TANK, False, 0, True, False, True, False)
 
             Case Else
                 WriteLog()

@@ -852,7 +852,7 @@ Partial Friend Class GraphDataForm
             Me.txt_TransientPipeStartTime.Text = CStr(0)
             ' If the units text is not recognized, the stop time box keeps its previous text.
             If CommonStrings.UnitsExist(Me.cmb_TransientPipeXUnits.Text) Then
-                Me.txt_TransientPipeStoptime.Text = CommonStrings.ToSTR(TransientControl.StopTime * GetConversionFactor(VariableEnum.TimePipe, TransientControl.TimeUnits, Me.cmb_TransientPipeXUnits.Text))
+                Me.txt_TransientPipeStoptime.Text = CommonStrings.ToSTR(TransientControl.StopTime * GetConversionFactor(TIME_UNITS, TransientControl.TimeUnits, Me.cmb_TransientPipeXUnits.Text))
             End If
 
             'UPGRADE_ISSUE: Control Me.tl_TransientPipeTimes couldn't be processed. Click for more: 'ms-help://MS.VSCC.11.0/DFCti60186/Microsoft_VisualStudio_Languages_2010_VBAuthoring_Client/Studio/|App/MSHelpStore/common/|MS.VSCC.11.0/DFCti60186/Microsoft_VisualStudio_Languages_2010_VBAuthoring_Client/http/SOFTWARE/Microsoft/Microsoft SDKs/Windows/v7.0A/WinFX/3.0/htmlfiles/wpf_bg.htm|href
@@ -893,7 +893,7 @@ Partial Friend Class GraphDataForm
             ' Same defaults as the pipe time range, converted with the pipe time variable type.
             Me.txt_TransientJunctionsStartTime.Text = CStr(0)
             If CommonStrings.UnitsExist(Me.cmb_TransientJunctionsXUnits.Text) Then
-                Me.txt_TransientJunctionsStoptime.Text = ToSTR(TransientControl.StopTime * GetConversionFactor(VariableEnum.TimePipe, TransientControl.TimeUnits, Me.cmb_TransientJunctionsXUnits.Text))
+                Me.txt_TransientJunctionsStoptime.Text = ToSTR(TransientControl.StopTime * GetConversionFactor(TIME_UNITS, TransientControl.TimeUnits, Me.cmb_TransientJunctionsXUnits.Text))
             End If
 
             'UPGRADE_ISSUE: Control Me.tl_TransientJunctionTimes couldn't be processed. Click for more: 'ms-help://MS.VSCC.11.0/DFCti60186/Microsoft_VisualStudio_Languages_2010_VBAuthoring_Client/Studio/|App/MSHelpStore/common/|MS.VSCC.11.0/DFCti60186/Microsoft_VisualStudio_Languages_2010_VBAuthoring_Client/http/SOFTWARE/Microsoft/Microsoft SDKs/Windows/v7.0A/WinFX/3.0/htmlfiles/wpf_bg.htm|href

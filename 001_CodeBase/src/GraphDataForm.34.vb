@@ -464,7 +464,7 @@ Partial Friend Class GraphDataForm
                 Next i
                 For Each item In tvw_PVSMultiPump.GetPumps(GraphDatMultiPump.GetPumpsEnum.All, False)
                     If item.show Then
-                        chklst_PvSMultiplePumps.AFTListSetCheckedItem(item.Tag)
+                        chklst_PvSMultiplePumps.AFTListSetCheckedItem(item.Tag, True)
                     End If
                 Next item
                 ' Called with Nothing arguments to run the same update a user click would trigger.

@@ -151,4 +151,212 @@ Partial Friend Class GraphDataForm
         GraphParamsSave()
     End Sub
 
+    ''' <summary>
+    ''' Readies the scenario a graph is built from before its data is read. This form graphs the
+    ''' output of the current scenario only: it keeps no list of saved or prior scenarios, so the
+    ''' two flags add none. With no output to read, the reason goes into FORMGraph.ErrorMessages
+    ''' and the graph functions build nothing.
+    ''' </summary>
+    Friend Sub SetupScenarios(ByVal bUseSavedScenarios As Boolean, ByVal bUsePriorScenarios As Boolean)
+        If OutputData.IsThereOutput = 0 Then
+            FORMGraph.ErrorMessages.Add(LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, "There is no output to graph. Run the model first."))
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Fills a pump station for the pump-versus-system correction: the pump, its piping group and
+    ''' the group's inlet and outlet junctions, the junctions of the group that a pipe from outside
+    ''' the group flows into (inlet) or out of (outlet), by the pipes' defined directions. A group
+    ''' holding only the pump gives the pump as both. ErrID is 1 when the group is not found, 2 when
+    ''' it has no inlet or no outlet junction, otherwise 0.
+    ''' </summary>
+    Private Sub SetPumpStationClassObj(ByVal GroupIndex As Integer, ByVal PumpJctIndex As Integer, ByRef Station As PumpStationClass, ByRef ErrID As Integer)
+        ErrID = 0
+        Station.PumpJctIndex = PumpJctIndex
+        Station.GroupIndex = GroupIndex
+        Station.InletJctIndex = 0
+        Station.OutletJctIndex = 0
+        If GroupIndex <= 0 Then
+            ErrID = 1
+            Exit Sub
+        End If
+
+        Dim PipingGroup As CGroup = WkspGroups.Group(GroupIndex)
+        If PipingGroup.NumPipes = 0 Then
+            ' Just the pump: the station is the pump itself.
+            Station.InletJctIndex = PumpJctIndex
+            Station.OutletJctIndex = PumpJctIndex
+            Exit Sub
+        End If
+
+        For j As Integer = 1 To PipingGroup.NumJcts
+            Dim JctIndex As Integer = PipingGroup.JctIndex(j)
+            If JctIndex <= 0 Then Continue For
+            For k As Integer = 1 To JctObj(JctIndex).NumberOfPipes
+                Dim PipeIndex As Integer = JctObj(JctIndex).PipeIndex(k)
+                If PipeIndex <= 0 Then Continue For
+                If PipingGroup.IsPipeInGroup(PipeObj(PipeIndex).Number) Then Continue For
+                If PipeObj(PipeIndex).DownstreamJctIndex = JctIndex And Station.InletJctIndex = 0 Then
+                    Station.InletJctIndex = JctIndex
+                ElseIf PipeObj(PipeIndex).UpstreamJctIndex = JctIndex And Station.OutletJctIndex = 0 Then
+                    Station.OutletJctIndex = JctIndex
+                End If
+            Next k
+        Next j
+
+        If Station.InletJctIndex = 0 Or Station.OutletJctIndex = 0 Then ErrID = 2
+    End Sub
+
+    ''' <summary>
+    ''' Builds the system curve relative to the junction chosen on the system curve tab: the
+    ''' junction's flow is set at evenly stepped values from the start to the end flow and the
+    ''' network is re-solved at each one (RunSolver, runsolverGraph), as the pump version does. A
+    ''' pump is set to fixed flow and the head rise across it (negated, so the system's loss) is
+    ''' plotted; an assigned flow junction takes the flow and the stagnation pressure (or energy
+    ''' gradeline for head) it needs is plotted. The flow is set directly, so no search for it is
+    ''' needed. Other junction types cannot take a flow and are refused with a message. The
+    ''' junction is restored and the model re-solved afterwards; ErrorFlag comes back True after a
+    ''' cancel or a solver failure.
+    ''' </summary>
+    Private Sub DrawSystemCurve(ByRef ErrorFlag As Boolean)
+        Dim ErrorMessage As String = ""
+        If cmb_SystemJunctions.SelectedIndex < 0 Then
+            ErrorMessage = "Please select the relative junction for the curve."
+        ElseIf Len(cmb_SystemDataPoints.Text) = 0 Then
+            ErrorMessage = "Please specify number of data points."
+        ElseIf Len(txt_SystemFlowStart.Text) = 0 Then
+            ErrorMessage = "Please specify starting flow rate."
+        ElseIf Len(txt_SystemFlowEnd.Text) = 0 Then
+            ErrorMessage = "Please specify ending flow rate."
+        ElseIf CommonNumbers.CSingle(txt_SystemFlowStart.Text, False, False) >= CommonNumbers.CSingle(txt_SystemFlowEnd.Text, False, False) Then
+            ErrorMessage = "Ending flow must be greater than starting flow."
+        End If
+
+        Dim JctIndex As Integer = -1
+        If Len(ErrorMessage) = 0 Then
+            JctIndex = JctIndexFromTag(cmb_SystemJunctions.AFTListSelectedValue)
+            If JctIndex <= 0 Then
+                ErrorMessage = "Please select the relative junction for the curve."
+            ElseIf JctObj(JctIndex).JctType <> JunctionTypeEnum.PUMP And JctObj(JctIndex).JctType <> JunctionTypeEnum.FLOW_KNOWN Then
+                ErrorMessage = "The relative junction for a system curve must be a pump or an assigned flow junction, whose flow can be set."
+            End If
+        End If
+
+        If Len(ErrorMessage) > 0 Then
+            ErrorFlag = True
+            MsgBoxtoErrorMsg(ErrorMessage, MsgBoxStyle.Information, AFTAppName)
+            Exit Sub
+        End If
+
+        SystemCurveValveStateChangesAllowed = CommonControls.IsCheckBoxChecked(chk_SystemValveStateChanges)
+        CurveExplanationString = ""
+
+        Dim FlowUnits As String = cmb_SystemXUnits.Text
+        Dim YUnits As String = cmb_SystemYUnits.Text
+        ' The pressure type list holds "Head" then "Pressure".
+        Dim UseHead As Boolean = (cmb_SystemPressureType.SelectedIndex = 0)
+        Dim IsPump As Boolean = (JctObj(JctIndex).JctType = JunctionTypeEnum.PUMP)
+        Dim NumIntervals As Integer = CommonNumbers.CInteger(cmb_SystemDataPoints.Text, False) - 1
+        If NumIntervals < 1 Then NumIntervals = 1
+        Dim FlowStart As Single = CommonNumbers.CSingle(txt_SystemFlowStart.Text, False, False)
+        Dim FlowEnd As Single = CommonNumbers.CSingle(txt_SystemFlowEnd.Text, False, False)
+
+        ' Snapshot of the junction before its flow is set; copied back at the end.
+        Dim JctRestore As New CJctCommon
+        JctRestore.InitializeJctType(JctObj(JctIndex).JctType)
+        JctRestore.ThisIsATempObj = True
+        JctRestore.CopyMeFrom(JctObj(JctIndex), 5)
+
+        ' An assigned flow junction takes mass flow: volumetric units (flow type list "Volumetric"
+        ' then "Mass") are turned into mass flow with the density in its pipe.
+        Dim MassPerFlowUnit As Single = 1
+        If Not IsPump Then
+            If cmb_SystemFlowType.SelectedIndex = 1 Then
+                MassPerFlowUnit = Convert_To_lbm_s(FlowUnits)
+            Else
+                MassPerFlowUnit = CSng(Convert_To_CFS(FlowUnits) * DensityStaticInPipe(JctObj(JctIndex).PipeIndex(1), 2))
+            End If
+        End If
+
+        CurveExplanationString = "System curve relative to junction: " & JctObj(JctIndex).NumberAndName(True, 1, True)
+        If IsPump Then
+            CurveExplanationString &= vbCr & "The pump is set to Fixed Flow at each flow below; the Head Rise across it equals the system Head Loss at that flow."
+        Else
+            CurveExplanationString &= vbCr & "The assigned flow junction takes each flow below; the " & If(UseHead, "energy gradeline", "stagnation pressure") & " it needs is graphed."
+        End If
+        CurveExplanationString &= vbCr
+
+        Dim WaitMessage As String = "Please wait. Generating system curve. "
+        FormGraphCancel.DisplayStatus(WaitMessage, True)
+
+        Dim SystemPlot As DevExpress.XtraCharts.Series = FORMGraph.GraphSeriesSwiftNew()
+        Dim Values() As Double
+        ReDim Values(MaxJctIndex)
+        Dim SolverStatusStr As String
+        Dim Cancelled As Boolean = False
+
+        If IsPump Then
+            JctObj(JctIndex).JPump.PumpType = 2
+            JctObj(JctIndex).JPump.DesignFlowHeadUnits = FlowUnits
+        Else
+            JctObj(JctIndex).JFlowKnown.FlowType = 1
+            JctObj(JctIndex).JFlowKnown.FlowUnits = "lbm/sec"
+        End If
+
+        For FlowPt As Integer = 1 To NumIntervals + 1
+            Dim CurrentFlow As Single = CSng((FlowPt - 1) / NumIntervals * (FlowEnd - FlowStart) + FlowStart)
+            If IsPump Then
+                JctObj(JctIndex).JPump.DesignFlowHead = CurrentFlow / JctObj(JctIndex).JPump.NumberParallelPumps
+            Else
+                JctObj(JctIndex).JFlowKnown.Flow = CurrentFlow * MassPerFlowUnit
+            End If
+            SolverStatusStr = " System Curve, Plot Point # = " & ToSTR(FlowPt) & ", Flow = " & ToSTR(CurrentFlow) & " " & FlowUnits
+            FormGraphCancel.DisplayStatus(WaitMessage & " Point " & ToSTR(FlowPt) & " of " & ToSTR(NumIntervals + 1) & ", Flow = " & ToSTR(CurrentFlow) & " " & FlowUnits, True)
+
+            ' Lets a cancel be processed between solves.
+            System.Windows.Forms.Application.DoEvents()
+            If FormGraphCancel.DisplayStatusCancel Then
+                ErrorFlag = True
+                Cancelled = True
+                Exit For
+            End If
+
+            RunSolver(runsolverEnum.runsolverGraph, ErrorFlag, SolverStatusStr)
+            If ErrorFlag Then Exit For
+
+            Dim SystemReading As Single
+            If IsPump Then
+                GetJctOutputVars(Values, If(UseHead, JctOutputParameters.OUT_JCT_DH, JctOutputParameters.OUT_JCT_DPO), YUnits, JctIndex, True, -1, False, 3)
+                SystemReading = -CSng(Values(JctIndex))
+            Else
+                GetJctOutputVars(Values, If(UseHead, JctOutputParameters.OUT_JCT_EGL_IN, JctOutputParameters.OUT_JCT_PO_IN), YUnits, JctIndex, True, -1, False, 3)
+                SystemReading = CSng(Values(JctIndex))
+            End If
+            FORMGraph.GraphSeriesAddPoint(SystemPlot, CurrentFlow, SystemReading, True)
+            CurveExplanationString &= vbCr & "Graphed Data Point #" & FlowPt & ": Flow = " & CommonNumbers.FormattedNumber(CurrentFlow, CurrentFlow, CurrentFlow, -1) & _
+                " " & FlowUnits & ", Pressure/Head = " & CommonNumbers.FormattedNumber(SystemReading, SystemReading, SystemReading, -1) & " " & YUnits
+        Next FlowPt
+
+        FormGraphCancel.DisplayStatus("", True)
+        If Not Cancelled Then
+            SystemPlot.LegendText = "SYSTEM"
+            FORMGraph.GRA_Data.Series.Add(SystemPlot)
+        End If
+
+        ' Puts the junction back and re-solves, so the output describes the user's model again.
+        JctObj(JctIndex).CopyMeFrom(JctRestore, 5)
+        JctRestore = Nothing
+        SolverStatusStr = ""
+        Dim RestoreError As Boolean = False
+        RunSolver(runsolverEnum.runsolverGraph, RestoreError, SolverStatusStr)
+        If Cancelled Then ScenarioMgr.UnarchiveOutput(1, False)
+        SortOutputByTag()
+        If Cancelled Then Exit Sub
+
+        mFormUsageType = formusageEnum.formusageGraphSystemCurve
+        SetDefaultLegend(ErrorFlag)
+        SetDefaultLabels()
+        FORMGraph.GenerationDetails = CurveExplanationString
+    End Sub
+
 End Class

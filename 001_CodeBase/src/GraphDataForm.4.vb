@@ -219,7 +219,7 @@ Partial Friend Class GraphDataForm
                         GoTo EndCombo
                     End If
 
-                Case COMPDATA.unittypeenum.unittypePRESS
+                Case UnitTypeEnum.unittypePressure
                     ' Absolute units need only a factor from psia. Gauge units are converted
                     ' through their absolute counterpart, and the difference from AbsShift becomes
                     ' the offset added to every value.
@@ -236,7 +236,7 @@ Partial Friend Class GraphDataForm
 
                 ' Temperature needs both a factor and an offset, so both come from the units
                 ' table.
-                Case COMPDATA.unittypeenum.unittypeTEMP
+                Case UnitTypeEnum.unittypeTemp
                     UNITS.GetTemperatureConversionConstants(ParmUnits, ParmFactor, ParmShift)
 
                 ' Other unit types take a plain factor from the family's base unit to the selected

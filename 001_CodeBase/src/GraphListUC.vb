@@ -585,6 +585,16 @@ Friend Class GraphListUC
 
     End Sub
 
+    ''' <summary>
+    ''' The "&lt; Graph Sets" button of the graph toolbar: hides the page of the graph control panel
+    ''' that holds this graph list, or shows it again when it is hidden.
+    ''' </summary>
+    Friend Sub menuHide()
+        Dim Page As DevExpress.XtraTab.XtraTabPage = TryCast(Me.Parent, DevExpress.XtraTab.XtraTabPage)
+        If Page Is Nothing Then Exit Sub
+        Page.PageVisible = Not Page.PageVisible
+    End Sub
+
     Friend Sub menuRename()
         'Perform rename operation - for sets and groups
 

@@ -112,6 +112,133 @@ Partial Module IOFILES
         PrintLine(FileNum, "GSC Goal=" & WorkspacePref.GSCGoal)
     End Sub
 
+    ' Reads the workspace preferences SaveWorkspacePref writes (the lines of the section the
+    ' reader has loaded). A missing line leaves its preference as it is; with AllRequired set, the
+    ' first missing line ends the read, its name in ErrLocation.
+    Public Sub WorkspacePrefRead(ByRef AllRequired As Integer, ByRef ErrLocation As String)
+        Dim Value As String = ""
+        Dim Parts() As String
+
+        If ReadWorkspaceLine("JunctionLabelColor", Value, AllRequired, ErrLocation) Then WorkspacePref.JctLabelColor = ColorTranslator.FromOle(CInteger(Value)) Else If AllRequired Then Exit Sub
+        If ReadWorkspaceLine("PipeLabelColor", Value, AllRequired, ErrLocation) Then WorkspacePref.PipeLabelColor = ColorTranslator.FromOle(CInteger(Value)) Else If AllRequired Then Exit Sub
+        If ReadWorkspaceLine("PipeColor", Value, AllRequired, ErrLocation) Then WorkspacePref.PipeColor = ColorTranslator.FromOle(CInteger(Value)) Else If AllRequired Then Exit Sub
+        If ReadWorkspaceLine("SelectColor", Value, AllRequired, ErrLocation) Then WorkspacePref.SelectColor = ColorTranslator.FromOle(CInteger(Value)) Else If AllRequired Then Exit Sub
+        If ReadWorkspaceLine("WorkspaceColor", Value, AllRequired, ErrLocation) Then WorkspacePref.WorkspaceBaseColor = ColorTranslator.FromOle(CInteger(Value)) Else If AllRequired Then Exit Sub
+        If ReadWorkspaceLine("WorkspaceChildColor", Value, AllRequired, ErrLocation) Then WorkspacePref.WorkspaceChildColor = ColorTranslator.FromOle(CInteger(Value)) Else If AllRequired Then Exit Sub
+        If ReadWorkspaceLine("WorkspaceGrandChildColor", Value, AllRequired, ErrLocation) Then WorkspacePref.WorkspaceGrandChildColor = ColorTranslator.FromOle(CInteger(Value)) Else If AllRequired Then Exit Sub
+        If ReadWorkspaceLine("WorkspaceOptimizedColor", Value, AllRequired, ErrLocation) Then WorkspacePref.WorkspaceOptimizedColor = ColorTranslator.FromOle(CInteger(Value)) Else If AllRequired Then Exit Sub
+        If ReadWorkspaceLine("WorkspaceGridColor", Value, AllRequired, ErrLocation) Then WorkspacePref.GridColor = ColorTranslator.FromOle(CInteger(Value)) Else If AllRequired Then Exit Sub
+        If ReadWorkspaceLine("UndefinedColor", Value, AllRequired, ErrLocation) Then WorkspacePref.UndefinedColor = ColorTranslator.FromOle(CInteger(Value)) Else If AllRequired Then Exit Sub
+        If ReadWorkspaceLine("ClosedJctColor", Value, AllRequired, ErrLocation) Then WorkspacePref.ClosedJctColor = ColorTranslator.FromOle(CInteger(Value)) Else If AllRequired Then Exit Sub
+        If ReadWorkspaceLine("GridSize", Value, AllRequired, ErrLocation) Then WorkspacePref.GridSizeIndex = CInteger(Value) Else If AllRequired Then Exit Sub
+        If ReadWorkspaceLine("GridShow", Value, AllRequired, ErrLocation) Then WorkspacePref.ShowGrid = CBoolean(Value) Else If AllRequired Then Exit Sub
+        If ReadWorkspaceLine("GridLineStyle", Value, AllRequired, ErrLocation) Then WorkspacePref.GridLineStyle = CInteger(Value) Else If AllRequired Then Exit Sub
+        If ReadWorkspaceLine("GridOn", Value, AllRequired, ErrLocation) Then WorkspacePref.SnapToGrid = Value Else If AllRequired Then Exit Sub
+        If ReadWorkspaceLine("Pipe Thickness", Value, AllRequired, ErrLocation) Then WorkspacePref.PipeLineThickness = Value Else If AllRequired Then Exit Sub
+        If ReadWorkspaceLine("Vary Thickness", Value, AllRequired, ErrLocation) Then WorkspacePref.VaryThickness = Value Else If AllRequired Then Exit Sub
+        If ReadWorkspaceLine("Thickness Parameters", Value, AllRequired, ErrLocation) Then
+            Parts = Value.Split(","c)
+            If Parts.Length >= 4 Then
+                WorkspacePref.DiaThickValues(1, 1) = CSingle(Parts(0))
+                WorkspacePref.DiaThickValues(1, 2) = CSingle(Parts(1))
+                WorkspacePref.DiaThickValues(2, 1) = CSingle(Parts(2))
+                WorkspacePref.DiaThickValues(2, 2) = CSingle(Parts(3))
+            End If
+        ElseIf AllRequired Then
+            Exit Sub
+        End If
+        If ReadWorkspaceLine("Thick Units", Value, AllRequired, ErrLocation) Then WorkspacePref.DiaThickUnits = Value Else If AllRequired Then Exit Sub
+        If ReadWorkspaceLine("Closed Pipe Style", Value, AllRequired, ErrLocation) Then WorkspacePref.ClosedPipeStyle = Value Else If AllRequired Then Exit Sub
+        If ReadWorkspaceLine("Junction Size", Value, AllRequired, ErrLocation) Then WorkspacePref.JunctionIconSize = Value Else If AllRequired Then Exit Sub
+        ReadWorkspaceFont(AllRequired, ErrLocation)
+        If ReadWorkspaceLine("Reverse CTRL", Value, AllRequired, ErrLocation) Then WorkspacePref.ReverseCTRL = Value Else If AllRequired Then Exit Sub
+        If ReadWorkspaceLine("Use Shift For Labels", Value, AllRequired, ErrLocation) Then WorkspacePref.UseShiftForLabelDrags = Value Else If AllRequired Then Exit Sub
+        If ReadWorkspaceLine("ShowNameNumber", Value, AllRequired, ErrLocation) Then WorkspacePref.ShowNameNum = Value Else If AllRequired Then Exit Sub
+        If ReadWorkspaceLine("JunctionLableLocation", Value, AllRequired, ErrLocation) Then WorkspacePref.JctLabelLoc = Value Else If AllRequired Then Exit Sub
+        If ReadWorkspaceLine("JunctionIconStyle", Value, AllRequired, ErrLocation) Then WorkspacePref.JctIconStyle = Value Else If AllRequired Then Exit Sub
+        If ReadWorkspaceLine("AutoIncPipe", Value, AllRequired, ErrLocation) Then WorkspacePref.AutoIncPipeLabel = Value Else If AllRequired Then Exit Sub
+        If ReadWorkspaceLine("AutoIncJct", Value, AllRequired, ErrLocation) Then WorkspacePref.AutoIncJctLabel = Value Else If AllRequired Then Exit Sub
+        If ReadWorkspaceLine("PipeArrow", Value, AllRequired, ErrLocation) Then WorkspacePref.ArrowsOnPipes = Value Else If AllRequired Then Exit Sub
+        If ReadWorkspaceLine("ReverseSelectBehavior", Value, AllRequired, ErrLocation) Then WorkspacePref.ReverseSelectBehavior = Value Else If AllRequired Then Exit Sub
+        If ReadWorkspaceLine("Popup", Value, AllRequired, ErrLocation) Then WorkspacePref.Popup = CBoolean(Value) Else If AllRequired Then Exit Sub
+        If ReadWorkspaceLine("AutoAdjust", Value, AllRequired, ErrLocation) Then WorkspacePref.AutoAdjust = CBoolean(Value) Else If AllRequired Then Exit Sub
+        If ReadWorkspaceLine("BackgroundPictureScaling", Value, AllRequired, ErrLocation) Then WorkspacePref.BackgroundPictureScaling = CSingle(Value) Else If AllRequired Then Exit Sub
+        If ReadWorkspaceLine("OrthogonalGridOnly", Value, AllRequired, ErrLocation) Then WorkspacePref.PipeDrawMode = Value Else If AllRequired Then Exit Sub
+    End Sub
+
+    ' The workspace font from its name, size, bold and italic lines; the font stays as it is
+    ' unless the name and size are both there.
+    Private Sub ReadWorkspaceFont(ByVal AllRequired As Integer, ByRef ErrLocation As String)
+        Dim FontName As String = ""
+        Dim SizeText As String = ""
+        Dim Value As String = ""
+        Dim Style As FontStyle = FontStyle.Regular
+        If Not ReadWorkspaceLine("Workspace Font Name", FontName, AllRequired, ErrLocation) Then Exit Sub
+        If Not ReadWorkspaceLine("Workspace Font Size", SizeText, AllRequired, ErrLocation) Then Exit Sub
+        If ReadWorkspaceLine("Workspace Font Bold", Value, AllRequired, ErrLocation) AndAlso CBoolean(Value) Then Style = Style Or FontStyle.Bold
+        If ReadWorkspaceLine("Workspace Font Italic", Value, AllRequired, ErrLocation) AndAlso CBoolean(Value) Then Style = Style Or FontStyle.Italic
+        Try
+            WorkspacePref.Font = New Font(FontName, CSingle(SizeText), Style)
+        Catch ex As Exception
+            WriteLog(ex)
+        End Try
+    End Sub
+
+    ' Reads the flow and closed-object symbol lines SaveWorkspaceSymbPref writes, as
+    ' WorkspacePrefRead does.
+    Public Sub WorkspaceFlowSymbolRead(ByRef AllRequired As Integer, ByRef ErrLocation As String)
+        Dim Value As String = ""
+        If ReadWorkspaceLine("Use Flow Symbols", Value, AllRequired, ErrLocation) Then WorkspacePref.UseFlowSymbols = Value Else If AllRequired Then Exit Sub
+        If ReadWorkspaceLine("Inflow", Value, AllRequired, ErrLocation) Then WorkspacePref.InflowSymbol = Value Else If AllRequired Then Exit Sub
+        If ReadWorkspaceLine("Outflow", Value, AllRequired, ErrLocation) Then WorkspacePref.OutflowSymbol = Value Else If AllRequired Then Exit Sub
+        If ReadWorkspaceLine("Use Closed Symbols", Value, AllRequired, ErrLocation) Then WorkspacePref.UseClosedSymbols = Value Else If AllRequired Then Exit Sub
+        If ReadWorkspaceLine("Show Closed Jct Border", Value, AllRequired, ErrLocation) Then WorkspacePref.ShowClosedJctBorder = Value Else If AllRequired Then Exit Sub
+        If ReadWorkspaceLine("Pipes", Value, AllRequired, ErrLocation) Then WorkspacePref.ClosedPipeSymbol = Value Else If AllRequired Then Exit Sub
+        If ReadWorkspaceLine("Junctions", Value, AllRequired, ErrLocation) Then WorkspacePref.ClosedJctSymbol = Value Else If AllRequired Then Exit Sub
+        If ReadWorkspaceLine("Transient Data", Value, AllRequired, ErrLocation) Then WorkspacePref.TransientExistsSymbol = Value Else If AllRequired Then Exit Sub
+        If ReadWorkspaceLine("Transient Special Con", Value, AllRequired, ErrLocation) Then WorkspacePref.TransientSpecialConditionSymbol = Value Else If AllRequired Then Exit Sub
+        If ReadWorkspaceLine("GSC Variable", Value, AllRequired, ErrLocation) Then WorkspacePref.GSCVariable = Value Else If AllRequired Then Exit Sub
+        If ReadWorkspaceLine("GSC Goal", Value, AllRequired, ErrLocation) Then WorkspacePref.GSCGoal = Value Else If AllRequired Then Exit Sub
+    End Sub
+
+    ' Writes the [Layout] section Read_INI_Layout reads: the main window's state and bounds in
+    ' pixels (MDI LAYOUT), then each work window's state and bounds in twips.
+    Public Sub Write_INI_Layout()
+        Dim Lines As New List(Of String)
+        Dim Keys() As String = {"MDI LAYOUT", "WS LAYOUT", "MD LAYOUT", "OP LAYOUT", "GR LAYOUT", "VR LAYOUT"}
+        Dim WindowForm As System.Windows.Forms.Form = Nothing
+        Dim k As Integer
+
+        If EXE_Mode Then On Error Resume Next
+
+        Delete_INI_Section("Layout")
+        Lines.Add("[Layout]")
+        For k = 0 To 5
+            If k = 0 Then
+                With FORMMDI
+                    Lines.Add(Keys(k) & "=" & CInt(.WindowState) & "," & .Left & "," & .Top & "," & .Width & "," & .Height)
+                End With
+            Else
+                Call GetPrimaryForm(k, WindowForm)
+                If WindowForm IsNot Nothing Then
+                    With WindowForm
+                        Lines.Add(Keys(k) & "=" & CInt(.WindowState) & "," & CDecimalWrite(ToSTR(ConvertPixelsToTwipsX(.Left))) & "," & CDecimalWrite(ToSTR(ConvertPixelsToTwipsY(.Top))) & "," & CDecimalWrite(ToSTR(ConvertPixelsToTwipsX(.Width))) & "," & CDecimalWrite(ToSTR(ConvertPixelsToTwipsY(.Height))))
+                    End With
+                End If
+            End If
+        Next k
+        Lines.Add(" ")
+        IO.File.AppendAllLines(INI_FileName, Lines)
+    End Sub
+
+    Private Function ReadWorkspaceLine(ByVal Key As String, ByRef Value As String, ByVal AllRequired As Integer, ByRef ErrLocation As String) As Boolean
+        Dim LineNum As Integer = 0
+        Dim NotFound As String = ""
+        GetInputLine(Key, LineNum, Value, NotFound)
+        If LineNum = 0 And AllRequired <> 0 Then ErrLocation = NotFound
+        Return LineNum > 0
+    End Function
+
     Public Sub UnitPrefRead(ByRef AllRequired As Integer, ByRef ErrLocation As String, Optional ByVal OnlyResetIfSameUnitSystem As Boolean = False)
         '----------------------------------------------------------------------------------------------------------------------
         '   This sub reads the arrow.ini entries

@@ -176,8 +176,8 @@ RetryLoop:
         FileOpen(InFileNum, INI_FileName, OpenMode.Input, , OpenShare.Shared)
 
         Line = ""
-        ' The header text comes from the fluid model database, so the section name follows that
-        ' database.
+        ' The section of the model data preferences (the heading does not depend on the database
+        ' asked).
         SectionHeader = COMPDATA.DatabaseObj(1).GetDBSectionHeader(CDatabaseObject.dbFieldTypes.dbFieldModelDataPref, False)
         Do Until ToUpperAFT(Line) = SectionHeader Or EOF(InFileNum)
             Line = LineInput(InFileNum)

@@ -17,6 +17,9 @@ Imports System.Runtime.InteropServices
 
 Partial Module IOFILES
 
+    ' Line counter of the INI copies below, reset before each copy.
+    Private LINE As Integer
+
     ''' <summary>
     ''' Rewrites only the [Solution Preferences] section of the INI file. Lines before it are copied
     ''' through a temp file, the old entries are replaced, and every later section is kept.

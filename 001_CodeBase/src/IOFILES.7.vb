@@ -608,9 +608,9 @@ ErrHandler:
 
 		ErrLocation = ""
 
-		' Reads one line per category from Elbow through PressureSource, keyed by the category
+		' Reads one line per category from Elbow through the last category, keyed by the category
 		' text.
-		For LossCalcType = CAddLoss.addlossCatEnum.addlossCatElbow To CAddLoss.addlossCatEnum.addlossCatPressureSource
+		For LossCalcType = CAddLoss.addlossCatEnum.addlossCatElbow To CAddLoss.addlossCatEnum.addlossCatMax
 			GetInputLine(AddLossMgr.GetAddLossCatText(LossCalcType, 0), ValueCount, buf, ErrLocation)
 			' When all keys are required, the first missing category stops the loop, and later
 			' categories keep their current favorites.

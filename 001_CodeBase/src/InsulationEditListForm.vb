@@ -401,7 +401,7 @@ Friend Class InsulationEditListForm
     ''' </summary>
     Private Sub LST_Insulation_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles LST_Insulation.SelectedIndexChanged
         Dim DataOKCalled As Integer, msg As String
-        Dim i As Integer, intProp As Integer, j As Integer, vals() As String
+        Dim i As Integer, intProp As Integer, j As Integer, vals As String
         Dim TUnits As String, pType As String
 
         CurrentInsulationObj = Nothing

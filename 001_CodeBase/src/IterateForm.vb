@@ -11,9 +11,18 @@ Friend Class IterateForm
 	''' <summary>Set by Cancel (or APICancel); RunSolver stops after the current iteration.</summary>
 	Public CancelRequested As Boolean
 
+	Public Enum solutionformEnum
+		solutionformIdle = 0
+		solutionformRunning = 1
+	End Enum
+
+	''' <summary>Running from StartRun until EndRun, so the control API can tell a run is on.</summary>
+	Public SolutionFormStatus As solutionformEnum = solutionformEnum.solutionformIdle
+
 	''' <summary>Clears the window for a new run and shows it.</summary>
 	Public Sub StartRun(ByVal Title As String)
 		CancelRequested = False
+		SolutionFormStatus = solutionformEnum.solutionformRunning
 		If Len(Title) > 0 Then
 			LBL_Title.Text = Title
 		Else
@@ -57,6 +66,7 @@ Friend Class IterateForm
 
 	''' <summary>Ends a run: the window closes when the run succeeded and stays to show why when it did not.</summary>
 	Public Sub EndRun(ByVal Succeeded As Boolean)
+		SolutionFormStatus = solutionformEnum.solutionformIdle
 		BTN_History.Enabled = HistoryNumber > 0
 		If Succeeded Then
 			LBL_Status.Text = "Solution converged."

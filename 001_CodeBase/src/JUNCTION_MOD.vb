@@ -9,6 +9,9 @@ Partial Module JUNCTION
     Public EventJctNumberByTime() As Integer
     Public EventMessagesActualTime() As Single
 
+    ' Set once a loaded valve uses Grove FlexFlo data, which lets the program use the FlexFlo code.
+    Public GroveFlexFlo As Boolean
+
     ' Junction type numbers (CJctCommon.JctType) under their short names; Gain is the last type.
     Public Enum eJctType
         Branch = JunctionTypeEnum.BRANCH
@@ -258,6 +261,55 @@ Function Orifice_Area_From_K(ByRef KFactor As Single, ByRef PipeArea As Single, 
 
 End Function
 
+''' <summary>
+''' The K factor of a valve of flow coefficient CvOrKv (a Kv when the control valve's loss type
+''' is 7, a Cv otherwise) on the junction's first pipe: K = 890.3 d^4 / Cv^2, d the pipe's inner
+''' diameter in inches. mdot and Xt are the flow and pressure-drop ratio of the gas sizing form;
+''' this liquid relation needs neither. -1 when there is no pipe or no positive coefficient.
+''' </summary>
+Function K_From_Cv_Or_Kv_Arrow(ByVal JctIndex As Integer, ByVal mdot As Double, ByVal CvOrKv As Single, ByVal Xt As Single) As Single
+	Dim PipeIndex As Integer
+	Dim Cv As Double
+	Dim DiaInches As Double
+
+	K_From_Cv_Or_Kv_Arrow = -1
+	If JctIndex <= 0 Or CvOrKv <= 0 Then Exit Function
+	PipeIndex = JctObj(JctIndex).PipeIndex(1)
+	If PipeIndex <= 0 Then Exit Function
+	Cv = CvOrKv
+	If Not JctObj(JctIndex).JControlValve Is Nothing Then
+		If JctObj(JctIndex).JControlValve.LossType = 7 Then Cv = Kv_To_Cv(CvOrKv)
+	End If
+	DiaInches = PipeObj(PipeIndex).IDFeet(diaChangeEnum.diaSolverReduced) * 12.0#
+	If DiaInches <= 0 Then Exit Function
+	K_From_Cv_Or_Kv_Arrow = CSng(890.3 * DiaInches ^ 4 / Cv ^ 2)
+End Function
+
+''' <summary>
+''' The Cv of the control valve's full-open K (FullOpenLoss) on the junction's upstream pipe
+''' (UpstreamPipe) or downstream pipe: Cv = d^2 (890.3 / K)^0.5, d in inches. mdot belongs to
+''' the gas sizing form and is not needed here. -1 when there is no pipe or no positive K.
+''' </summary>
+Function Cv_From_K_Arrow(ByVal JctIndex As Integer, ByVal mdot As Single, ByVal UpstreamPipe As Boolean) As Single
+	Dim PipeIndex As Integer
+	Dim K As Double
+	Dim DiaInches As Double
+
+	Cv_From_K_Arrow = -1
+	If JctIndex <= 0 Then Exit Function
+	If JctObj(JctIndex).JControlValve Is Nothing Then Exit Function
+	K = JctObj(JctIndex).JControlValve.FullOpenLoss
+	If UpstreamPipe Then
+		PipeIndex = JctObj(JctIndex).PipeIndex(1)
+	Else
+		PipeIndex = JctObj(JctIndex).PipeIndex(2)
+	End If
+	If PipeIndex <= 0 Or K <= 0 Then Exit Function
+	DiaInches = PipeObj(PipeIndex).IDFeet(diaChangeEnum.diaSolverReduced) * 12.0#
+	If DiaInches <= 0 Then Exit Function
+	Cv_From_K_Arrow = CSng(DiaInches ^ 2 * System.Math.Sqrt(890.3 / K))
+End Function
+
   Public Function GetVacValveTypeText(ByRef ValveType As Integer, Optional ByRef Short_Renamed As Boolean = False) As String
 	  Dim S As String
 
@@ -302,6 +354,12 @@ End Function
 	  End If
 
   End Sub
+
+  ' Columns of the constants grid: the name of each row, then its value (where the parameter and
+  ' units combos sit).
+  Private NotInheritable Class COMMON_CONSTANTS
+	  Public Const cCol_Parameter As Integer = 1
+  End Class
 
   Private Sub SetConstantsGridComboBoxIndices(ByRef Grid1 As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic)
 	  'This sub will set the tags for the special combo boxes in the constants grid.

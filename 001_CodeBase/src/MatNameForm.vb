@@ -248,7 +248,7 @@ Partial Friend Class MatNameForm
 
         If Len(TXT_Roughness.Text) = 0 And LBL_Roughness.Enabled Then
             Select Case CMB_RoughnessType.AFTListSelectedValue
-                Case frictionModel.Colebrook, frictionModel.HazenWillams, frictionModel.Hooper, frictionModel.hooperKinematic, frictionModel.SpecificResistance
+                Case frictionModels.frictionAbsolute, frictionModels.frictionHW, frictionModels.frictionRelative, frictionModels.frictionExplicit, frictionModels.frictionResistance
                     PassCheck = False
                     MsgString = "No Friction Value data was entered."
                     MsgBox(MsgString, MsgBoxStyle.Information, AFTAppName)
@@ -458,7 +458,7 @@ Partial Friend Class MatNameForm
         CMB_RoughnessUnits.Enabled = True
 
         Select Case selected_index
-            Case frictionModel.Colebrook
+            Case frictionModels.frictionAbsolute
                 TXT_Roughness.Visible = True
                 CMB_RoughnessUnits.Visible = True
                 LBL_Roughness.Visible = True
@@ -470,7 +470,7 @@ Partial Friend Class MatNameForm
                 With TXT_Roughness
                     If .Enabled And .Visible Then .Focus()
                 End With
-            Case frictionModel.SpecificResistance
+            Case frictionModels.frictionResistance
                 TXT_Roughness.Visible = True
                 CMB_RoughnessUnits.Visible = True
                 LBL_Roughness.Visible = True
@@ -481,7 +481,7 @@ Partial Friend Class MatNameForm
                 With TXT_Roughness
                     If .Enabled And .Visible Then .Focus()
                 End With
-            Case frictionModel.HazenWillams, frictionModel.Hooper, frictionModel.hooperKinematic
+            Case frictionModels.frictionHW, frictionModels.frictionRelative, frictionModels.frictionExplicit
                 TXT_Roughness.Visible = True
                 LBL_Roughness.Visible = True
                 If TXT_Roughness.Text = "0" Then TXT_Roughness.Text = ""
@@ -496,10 +496,10 @@ Partial Friend Class MatNameForm
                     If .Enabled And .Visible Then .Focus()
                 End With
             ' Select Case stops at the first match, so this range only catches models between
-            ' Colebrook and SpecificResistance that the arms above do not list. For those the
+            ' absolute roughness and specific resistance that the arms above do not list. For those the
             ' value field is blanked and hidden. Models outside the range keep only the Enabled
             ' settings made above.
-            Case frictionModel.Colebrook To frictionModel.SpecificResistance
+            Case frictionModels.frictionAbsolute To frictionModels.frictionResistance
                 TXT_Roughness.Text = ""
                 TXT_Roughness.Visible = False
 

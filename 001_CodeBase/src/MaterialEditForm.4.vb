@@ -181,7 +181,7 @@ Partial Friend Class MaterialEditForm
         Exit Sub
 
 ErrFrm:
-        HandleError("SpecifyPhysicalProperties_buttonClicked", "FormsCommon", ErrorLog)
+        HandleError("SpecifyPhysicalProperties_buttonClicked", "FormsCommon")
         Exit Sub
     End Sub
 
@@ -323,7 +323,7 @@ ErrFrm:
 
 
 ErrFrm:
-        HandleError("LoadUserMaterial", "CustomMaterialForm", ErrorLog)
+        HandleError("LoadUserMaterial", "CustomMaterialForm")
         Exit Sub
     End Sub
 

@@ -920,4 +920,15 @@ Partial Friend Class MaterialEditForm
 
     End Sub
 
+    ''' <summary>
+    ''' Each change is written to the database when it is made, so Cancel cannot take it back: it
+    ''' closes the window and, as OK does, rebuilds the material list when the database changed.
+    ''' </summary>
+    Private Sub BTN_Cancel_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Cancel.Click
+        If Me.DBChanged = True Then
+            UpdateCstmMatList()
+        End If
+        Me.Close()
+    End Sub
+
 End Class

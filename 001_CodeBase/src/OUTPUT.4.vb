@@ -551,6 +551,14 @@ Partial Module OUTPUT
     End Sub
 
     ''' <summary>
+    ''' Fills the combo with the units of pipe transient result ParamIndex and selects Units when
+    ''' known.
+    ''' </summary>
+    Public Sub LoadPipeTransientOutputComboBox(ByRef Combo As AFTComboBox, ByVal ParamIndex As Integer, ByVal Units As String)
+        LoadOutputUnitsCombo(Combo, COMPDATA.objtypesEnum.objtypePipeTransient, ParamIndex, Units)
+    End Sub
+
+    ''' <summary>
     ''' Rebuilds the display order of the pipe internal (along the pipe) results: every internal
     ''' parameter that can be shown, in ID order. A parameter already in the order keeps its
     ''' display units; a new one takes the preferred units of its unit type.
@@ -1004,4 +1012,169 @@ Partial Module OUTPUT
         System.IO.File.WriteAllText(FileName, sb.ToString)
         If ShowDoneMessage Then MsgBox("The output was saved to " & FileName & ".", MsgBoxStyle.Information, AFTAppName)
     End Sub
+    ''' <summary>
+    ''' Action code of the output readers (GetPipeOutputVars' ActionCode) for the values of the
+    ''' current solution, the readers' default.
+    ''' </summary>
+    Public Const INITSOLV2 As Integer = 3
+
+    ''' <summary>
+    ''' The rows of a summary grid: NumRows and, in RowIndex(1 To NumRows), the junction index of
+    ''' each row, in junction order. This version keeps the current scenario's results only, so the
+    ''' rows are that scenario's junctions of the grid's kind (pumps, valves as the transient file
+    ''' counts them, heat exchangers, tanks; every junction for the junction change and balance
+    ''' grids); the transient grids list the same junctions as their steady ones.
+    ''' </summary>
+    Public Sub GetMSRowIndexForSummary(ByVal SummaryGrid As Integer, ByRef NumRows As Integer, ByRef RowIndex() As Integer)
+        Dim J As Integer
+        Dim Rows As New List(Of Integer)
+        For J = 1 To MaxJctIndex
+            If JctObj(J) Is Nothing Then Continue For
+            Dim InGrid As Boolean
+            Select Case SummaryGrid
+                Case OutputForm.summarygridEnum.summarygridPump, OutputForm.summarygridEnum.summarygridPumpTrans
+                    InGrid = (JctObj(J).JctType = JunctionTypeEnum.PUMP)
+                Case OutputForm.summarygridEnum.summarygridValve, OutputForm.summarygridEnum.summarygridValveTrans
+                    Select Case JctObj(J).JctType
+                        Case JunctionTypeEnum.VALVE, JunctionTypeEnum.CONTROL_VALVE, JunctionTypeEnum.CHECK_VALVE, JunctionTypeEnum.RELIEF_VALVE, JunctionTypeEnum.THREE_WAY_VALVE
+                            InGrid = True
+                        Case Else
+                            InGrid = False
+                    End Select
+                Case OutputForm.summarygridEnum.summarygridHex, OutputForm.summarygridEnum.summarygridHexTrans
+                    InGrid = (JctObj(J).JctType = JunctionTypeEnum.HEAT_EXCH)
+                Case OutputForm.summarygridEnum.summarygridTank, OutputForm.summarygridEnum.summarygridTankTrans
+                    InGrid = (JctObj(J).JctType = JunctionTypeEnum.TANK)
+                Case Else
+                    InGrid = True
+            End Select
+            If InGrid Then Rows.Add(J)
+        Next J
+
+        NumRows = Rows.Count
+        ReDim RowIndex(NumRows)
+        For J = 1 To NumRows
+            RowIndex(J) = Rows(J - 1)
+        Next J
+    End Sub
+
+    ''' <summary>
+    ''' With settling slurry the net head results do not apply: every parameter of OutputParams whose
+    ''' name speaks of a net head is taken out of the lists (DisplayStatus -1).
+    ''' </summary>
+    Public Sub ChangeSlurryOutputParameters(ByVal OutputParams() As COutputParam)
+        If OutputParams Is Nothing Then Exit Sub
+        For Each Param As COutputParam In OutputParams
+            If Param Is Nothing Then Continue For
+            If InStr(1, Param.OutputCtrlName, "Net Head", CompareMethod.Text) > 0 Then Param.DisplayStatus = -1
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' An output parameter name without its "Average" word, as the design alert lists name the
+    ''' parameter ("Velocity Average" gives "Velocity").
+    ''' </summary>
+    Public Function StripAvg(ByVal ParamName As String) As String
+        If ParamName Is Nothing Then Return ""
+        Dim Kept As New List(Of String)
+        For Each Word As String In ParamName.Split(" "c)
+            If Len(Word) > 0 AndAlso Word <> "Average" AndAlso Word <> "Avg" Then Kept.Add(Word)
+        Next
+        Return String.Join(" ", Kept)
+    End Function
+
+    ''' <summary>
+    ''' 1-based position of the last occurrence of Character in Text, 0 when it does not occur.
+    ''' </summary>
+    Public Function FindLastCharacterOccurrence(ByVal Text As String, ByVal Character As String) As Integer
+        If Len(Text) = 0 Or Len(Character) = 0 Then Return 0
+        Return InStrRev(Text, Character)
+    End Function
+
+    ''' <summary>
+    ''' True when the pump junction JctIndex applies a viscosity correction; with JctIndex 0, when
+    ''' any pump of the model does.
+    ''' </summary>
+    Public Function ViscousPumpCorrectionsExist(Optional ByVal JctIndex As Integer = 0) As Boolean
+        Dim J As Integer
+        If JctIndex > 0 Then
+            If JctObj(JctIndex) Is Nothing Then Return False
+            If JctObj(JctIndex).JctType <> JunctionTypeEnum.PUMP Then Return False
+            Return JctObj(JctIndex).JPump.ViscosityCorrection <> 0
+        End If
+        For J = 1 To MaxJctIndex
+            If JctObj(J) IsNot Nothing AndAlso JctObj(J).JctType = JunctionTypeEnum.PUMP Then
+                If JctObj(J).JPump.ViscosityCorrection <> 0 Then Return True
+            End If
+        Next J
+        Return False
+    End Function
+
+    ''' <summary>
+    ''' The distinct pure Chempak species of the project fluids, in the order SeparatorJctForm lists
+    ''' them: a pure fluid adds itself, a mixture each component whose fraction is not negative.
+    ''' None unless the fluids come from Chempak (DatabaseSource 2).
+    ''' </summary>
+    Private Sub GetPureChempakSpecies(ByVal Names As List(Of String), ByVal FluidIRs As List(Of Integer))
+        Dim F As Integer
+        Dim J As Integer
+        If SystemData.DatabaseSource <> 2 Then Exit Sub
+        For F = 1 To SystemData.NumberOfProjectFluids
+            With SystemData.ProjectFluid(F)
+                If .CPNumFluidsInMixture = 0 Then
+                    If Not Names.Contains(.FluidName) Then
+                        Names.Add(.FluidName)
+                        FluidIRs.Add(.CPFluidIR)
+                    End If
+                Else
+                    For J = 1 To .CPNumFluidsInMixture
+                        If .CPMixture(J).MixtureFraction >= 0 AndAlso Not Names.Contains(.CPMixture(J).Fluidname) Then
+                            Names.Add(.CPMixture(J).Fluidname)
+                            FluidIRs.Add(.CPMixture(J).FluidIR)
+                        End If
+                    Next J
+                End If
+            End With
+        Next F
+    End Sub
+
+    Public Function GetNumberOfPureChempakFluids() As Integer
+        Dim Names As New List(Of String)
+        Dim FluidIRs As New List(Of Integer)
+        GetPureChempakSpecies(Names, FluidIRs)
+        Return Names.Count
+    End Function
+
+    ''' <summary>
+    ''' The Chempak fluid number (IR) of pure species Index (1-based), 0 when there is none.
+    ''' </summary>
+    Public Function GetPureFluidIR(ByVal Index As Integer) As Integer
+        Dim Names As New List(Of String)
+        Dim FluidIRs As New List(Of Integer)
+        GetPureChempakSpecies(Names, FluidIRs)
+        If Index < 1 Or Index > FluidIRs.Count Then Return 0
+        Return FluidIRs(Index - 1)
+    End Function
+
+    ''' <summary>
+    ''' A name for the active scenario's transient output file beside the model, after the
+    ''' convention of RenameOutFile: the model's name, "_", the first number that neither another
+    ''' scenario's output file nor a file in the model's folder takes, and ".out".
+    ''' </summary>
+    Public Function GetAvailableTransientOutputFilename() As String
+        Dim ModelName As String = System.IO.Path.GetFileNameWithoutExtension(Trim(ProjectName))
+        Dim NewName As String
+        Dim n As Integer = 0
+        Dim Taken As Boolean
+        Dim SI As Integer
+        Do
+            n = n + 1
+            NewName = ModelName & "_" & ToSTR(n) & ".out"
+            Taken = FileExists(ProjectDir & "\" & NewName)
+            For SI = 1 To ScenarioMgr.NumScenarios
+                If ToUpperAFT(ScenarioMgr.Scenario(SI).TransientOutputFileName) = ToUpperAFT(NewName) Then Taken = True
+            Next SI
+        Loop While Taken
+        Return NewName
+    End Function
 End Module

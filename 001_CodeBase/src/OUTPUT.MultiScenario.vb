@@ -15,6 +15,10 @@ Partial Module OUTPUT
     Public Sub OpenMSOutputFiles()
     End Sub
 
+    ' Closes what OpenMSOutputFiles opened: nothing in this version.
+    Public Sub CloseMSOutputFiles()
+    End Sub
+
     ' Lays out the output window after its grids were rebuilt: the output toolbar spans the
     ' window and the panels of the tabs are re-expanded, as a resize of the window does.
     Public Sub ArrangeFormOutput()

@@ -53,7 +53,7 @@ Partial Module OUTPUT
                         List1.Items.Add(LanguageObj.GetLangString(LangGroupEnum.langgroupSYSTEM_PROPERTIES, "Molecular Weight") & " =" & ToSTR(.MolecularWeight) & " " & "amu")
 
                         'Gas constant
-                        Dim Units As String = ParameterData.PreferredUnits(ParameterEnum.SpecificEnthalpy)
+                        Dim Units As String = ParameterData.PreferredUnits(SPECIFICHEAT_UNITS)
                         ' The gas constant is 1.9858532979618 divided by the molecular weight, in
                         ' Btu/lbm-R, then converted to the preferred enthalpy units. For example,
                         ' a weight of 28.97 gives about 0.06855 Btu/lbm-R.
@@ -157,7 +157,7 @@ Partial Module OUTPUT
                         List1.Items.Add("Molecular Weight= 18.016" & " amu")
 
                         'Gas constant
-                        Dim Units As String = ParameterData.PreferredUnits(ParameterEnum.SpecificEnthalpy)
+                        Dim Units As String = ParameterData.PreferredUnits(SPECIFICHEAT_UNITS)
                         ' Water's fixed weight of 18.016 gives about 0.1102 Btu/lbm-R before unit
                         ' conversion.
                         Dim MyString As String = "Gas Constant= " & ToSTR((Convert_From_Btu_p_lbm_R(Units) * 1.9858532979618) / 18.016) & " " & Units

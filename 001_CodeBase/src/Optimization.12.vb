@@ -47,7 +47,7 @@ Partial Module Optimization
                     ' linked pipe gets none and is only pointed at the pipe at the end of its link
                     ' chain.
                     If PipeObj(v).LinkData <= 0 Then
-                        Rectangular = (PipeObj(v).Geometry = PipeGeometry.geomRectangular)
+                        Rectangular = (PipeObj(v).Geometry = PipeGeomEnum.pipeGeomRectangular)
                         LinkedPipePointer(v) = 0
                         If Not Rectangular Then
                             NumDesignVariables = NumDesignVariables + 1

@@ -355,6 +355,11 @@ Partial Module Optimization
         optVRDirection = optMethodPenalty
         opMethodGA = optMethodGA
         ''' <summary>
+        ''' A discrete method run through the VisualDOC library that the sizing window does not
+        ''' offer; it lies above optMethodMax.
+        ''' </summary>
+        optVL = optMethodMax + 1
+        ''' <summary>
         ''' Names the advanced optimiser control window uses for the same methods: the four gradient
         ''' methods, the genetic algorithm, and the genetic algorithm paired with a discrete method.
         ''' </summary>
@@ -379,6 +384,10 @@ Partial Module Optimization
         optobjCatMonetary = 10
         optobjCatEngineering = 11
         optobjCatNonMonetary = 12
+        ''' <summary>
+        ''' The last category: the lookups by name try categories up to this one.
+        ''' </summary>
+        optobjCatProject = 12
         ''' <summary>
         ''' optobjCatLastValue has the same value as optobjCatEngineering, so optobjCatNonMonetary
         ''' (12) lies above it.

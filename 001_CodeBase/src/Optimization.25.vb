@@ -554,6 +554,131 @@ Partial Module Optimization
         If SortOrder = sortEnum.sortDescending Then Array.Reverse(Values, 1, Count)
     End Sub
 
+    ''' <summary>
+    ''' Default field separator of the data lines (the comma, sepTypeEnum.SepTypeComma).
+    ''' </summary>
+    Public Const sepNone As Integer = sepTypeEnum.SepTypeComma
+
+    ''' <summary>
+    ''' Line pointer that starts a key scan of the loaded file data at its first line.
+    ''' </summary>
+    Public Const NORMAL_SCAN As Integer = 0
+
+    ''' <summary>
+    ''' Object kind of a selection dialog limited to pipes (COMPDATA.objtypesEnum).
+    ''' </summary>
+    Public Const PIPEOBJECT As Integer = COMPDATA.objtypesEnum.objtypePipe
+
+    ''' <summary>
+    ''' State the solver run reports to the optimiser: a failed hydraulic solution (non-zero), the
+    ''' user's stop of the genetic search, and the optimisation status (positive once a feasible
+    ''' discrete design has been stored).
+    ''' </summary>
+    Public SolverFailed As Integer
+    Public UserStopGA As Boolean
+    Public CurrentOptimizationStatus As Integer
+
+    ''' <summary>
+    ''' True when the list already holds an item with this text.
+    ''' </summary>
+    Public Function ListItemAlreadyExists(ByVal List As AFTListBox, ByVal ItemText As String) As Boolean
+        If List.AFTList Is Nothing Then Return False
+        For Each Item As AFTListItem In List.AFTList
+            If Item.Name = ItemText Then Return True
+        Next
+        Return False
+    End Function
+
+    ''' <summary>
+    ''' Resets the cost report units to the preferred monetary units.
+    ''' </summary>
+    Public Sub SetUserCostReportUnits()
+        CostSettings.UserCostUnits = ParameterData.PreferredUnits(cPreferredUnitEnum.PREFMoney)
+    End Sub
+
+    ''' <summary>
+    ''' Lists the sizing settings: level, strategy, method, direction and objective.
+    ''' </summary>
+    Public Sub DispGenOptInfo(ByVal List As System.Windows.Forms.ListBox)
+        With OptimizationData
+            List.Items.Add("AUTOMATED SIZING")
+            List.Items.Add("Sizing Level = " & GetOptimizationLevelText(.OptimizeLevel))
+            If .GeneralStrategy = OptStrategyEnum.OptStrategyGenetic Then
+                List.Items.Add("Search Strategy = Genetic Algorithm")
+            Else
+                List.Items.Add("Search Strategy = Gradient")
+            End If
+            List.Items.Add("Search Method = " & GetOptimizationMethodText(.Method))
+            If .MinMaxFlag = MinMaxEnum.optMaximize Then
+                List.Items.Add("Objective = Maximize")
+            Else
+                List.Items.Add("Objective = Minimize")
+            End If
+            List.Items.Add("Objective Category = " & GetObjectiveCategoryName(.ObjectiveCategory))
+            For i As Integer = 1 To .NumObjectiveCostTypes
+                List.Items.Add("   " & GetObjectiveCostTypeName(.ObjectiveCostType(i), True))
+            Next i
+        End With
+        List.Items.Add("")
+    End Sub
+
+    ''' <summary>
+    ''' Lists the cost settings: level, system life, rates, initial cost limit and energy cost.
+    ''' </summary>
+    Public Sub DispGenCostInfo(ByVal List As System.Windows.Forms.ListBox)
+        With CostSettings
+            List.Items.Add("COST SETTINGS")
+            List.Items.Add("Cost Level = " & GetOptimizationLevelText(.CostLevel))
+            List.Items.Add("System Life = " & ToSTR(.SystemLife) & " " & .SystemLifeUnits)
+            List.Items.Add("Interest Rate = " & ToSTR(.InterestRate))
+            List.Items.Add("Inflation Rate = " & ToSTR(.InflationRate))
+            If .MaxInitialCost > 0 Then List.Items.Add("Maximum Initial Cost = " & ToSTR(.MaxInitialCost) & " " & .MaxInitialCostUnits)
+            If .EnergyCostSource = costsettingsourceEnum.costsettingsourceOtherInformation Then
+                List.Items.Add("Energy Cost = " & ToSTR(.EnergyCostValue) & " " & .EnergyCostUnits & " per " & .EnergyCostPerUnits)
+            Else
+                List.Items.Add("Energy Cost = from cost databases")
+            End If
+            For i As Integer = 1 To .NumCostTypes
+                List.Items.Add("   " & GetObjectiveCostTypeName(.CostType(i), True))
+            Next i
+        End With
+        List.Items.Add("")
+    End Sub
+
+    ''' <summary>
+    ''' Lists the size of the sizing problem as last set up: design variables, discrete ones,
+    ''' constraints, and the objective value.
+    ''' </summary>
+    Public Sub DispDetailedOptInfo(ByVal List As System.Windows.Forms.ListBox)
+        List.Items.Add("SIZING PROBLEM")
+        List.Items.Add("Design Variables = " & ToSTR(NumDesignVariables))
+        List.Items.Add("Discrete Design Variables = " & ToSTR(NumDiscreteDesignVariables))
+        List.Items.Add("Constraints = " & ToSTR(NumConstraints))
+        List.Items.Add("Objective Value = " & ToSTR(objective))
+        List.Items.Add("")
+    End Sub
+
+    ''' <summary>
+    ''' The cost of one type that the last cost calculation stored in a pipe (its own cost, or with
+    ''' CompType objtypeAddLoss its fittings' cost) or a junction. ResultIndex 0 is the current
+    ''' result, the only one kept.
+    ''' </summary>
+    Public Function GetObjCostValue(ByVal ResultIndex As Integer, ByVal ObjType As COMPDATA.objtypesEnum, ByVal ObjIndex As Integer,
+                                    ByVal CostType As optobjCostTypeEnum, ByVal CompType As COMPDATA.objtypesEnum) As Double
+        Select Case ObjType
+            Case COMPDATA.objtypesEnum.objtypePipe
+                If ObjIndex < 1 Or ObjIndex > MaxPipeIndex Then Return 0
+                If CompType = COMPDATA.objtypesEnum.objtypeAddLoss Then
+                    Return PipeObj(ObjIndex).GetCostForType(CostType, COMPDATA.objtypesEnum.objtypeAddLoss)
+                End If
+                Return PipeObj(ObjIndex).GetCostForType(CostType, COMPDATA.objtypesEnum.objtypePipe)
+            Case COMPDATA.objtypesEnum.objtypeJct
+                If ObjIndex < 1 Or ObjIndex > MaxJctIndex Then Return 0
+                Return JctObj(ObjIndex).GetCostForType(CostType)
+        End Select
+        Return 0
+    End Function
+
 End Module
 
 Partial Public Module UnitsConversion

@@ -247,7 +247,7 @@ Partial Module Optimization
                     ComputeCostForDevicesCalculateEnergy = False
                     For JctIndex = 1 To MaxJctIndex
                         With JctObj(JctIndex)
-                            If .JctType = CompTypeEnum.comtypePUMP And .JctOptimizationLevel >= OptimizationLevelEnum.OptimizeCostModelAndHyd Then
+                            If .JctType = JunctionTypeEnum.PUMP And .JctOptimizationLevel >= OptimizationLevelEnum.OptimizeCostModelAndHyd Then
                                 ComputeCostForDevicesCalculateEnergy = True
                                 Exit For
                             End If
@@ -335,7 +335,7 @@ Partial Module Optimization
                                 If JctObj(JctIndex).JctType <> JctObj(MatchJct).JctType Then
                                     NumJcts = NumJcts + 1
                                     JctFlagBehavior(JctIndex) = 1
-                                ElseIf JctObj(JctIndex).JctType = CompTypeEnum.comtypePUMP Then
+                                ElseIf JctObj(JctIndex).JctType = JunctionTypeEnum.PUMP Then
                                     If JctObj(JctIndex).JctOptimizationLevel > 0 Then
                                         ' Usage fraction is the sum of both pumps' operation cost
                                         ' multipliers, each scaled by Convert_To_Decimal of its
@@ -400,15 +400,15 @@ Partial Module Optimization
             With JctObj(JctIndex)
                 ' This check and the group check below use OptimizeCostModelAndHydSolve as the
                 ' threshold, while the component check above uses OptimizeCostModelAndHyd.
-                If (.JctType = CompTypeEnum.comtypePUMP Or .JctType = CompTypeEnum.comtypeCONVAL) _
+                If (.JctType = JunctionTypeEnum.PUMP Or .JctType = JunctionTypeEnum.CONTROL_VALVE) _
                         And .JctOptimizationLevel >= OptimizationLevelEnum.OptimizeCostModelAndHydSolve Then
                     PipeTypeMatch = False
                     For OptCostType = optobjCostTypeEnum.optobjCostTypeMaterial To optobjCostTypeEnum.optobjCostTypeOperation
                         CostGroup = .GetMaxCostGroup(OptCostType)
                         If Not EmptyString(CostGroup) Then
                             Select Case .JctType
-                                Case CompTypeEnum.comtypePUMP : CostGroupIndex = .JPump.GetMaxCostGroupIndex(OptCostType)
-                                Case CompTypeEnum.comtypeCONVAL : CostGroupIndex = .JControlValve.GetMaxCostGroupIndex(OptCostType)
+                                Case JunctionTypeEnum.PUMP : CostGroupIndex = .JPump.GetMaxCostGroupIndex(OptCostType)
+                                Case JunctionTypeEnum.CONTROL_VALVE : CostGroupIndex = .JControlValve.GetMaxCostGroupIndex(OptCostType)
                                 Case Else : CostGroupIndex = 0
                             End Select
                             If CostGroupIndex = 0 Then
@@ -468,14 +468,14 @@ Partial Module Optimization
             Next GrpIndex
             For JctIndex = 1 To MaxJctIndex
                 With JctObj(JctIndex)
-                    If (.JctType = CompTypeEnum.comtypePUMP Or .JctType = CompTypeEnum.comtypeCONVAL) _
+                    If (.JctType = JunctionTypeEnum.PUMP Or .JctType = JunctionTypeEnum.CONTROL_VALVE) _
                             And .JctOptimizationLevel >= OptimizationLevelEnum.OptimizeCostModelAndHydSolve Then
                         OptCostType = optobjCostTypeEnum.optobjCostTypeMaterial
                         Do
                             CostGroupIndex = 0
                             Select Case .JctType
-                                Case CompTypeEnum.comtypePUMP : CostGroupIndex = .JPump.GetMaxCostGroupIndex(OptCostType)
-                                Case CompTypeEnum.comtypeCONVAL : CostGroupIndex = .JControlValve.GetMaxCostGroupIndex(OptCostType)
+                                Case JunctionTypeEnum.PUMP : CostGroupIndex = .JPump.GetMaxCostGroupIndex(OptCostType)
+                                Case JunctionTypeEnum.CONTROL_VALVE : CostGroupIndex = .JControlValve.GetMaxCostGroupIndex(OptCostType)
                                 Case Else : CostGroupIndex = 0
                             End Select
                             If CostGroupIndex > 0 Then
@@ -505,7 +505,7 @@ Partial Module Optimization
                             ' Maintenance by jumping to Operation. Going past Operation sets 0,
                             ' which ends the loop.
                             OptCostType = OptCostType + 1
-                            If JctObj(JctIndex).JctType = CompTypeEnum.comtypePUMP And OptCostType = optobjCostTypeEnum.optobjCostTypeMaintenance Then
+                            If JctObj(JctIndex).JctType = JunctionTypeEnum.PUMP And OptCostType = optobjCostTypeEnum.optobjCostTypeMaintenance Then
                                 OptCostType = optobjCostTypeEnum.optobjCostTypeOperation
                             ElseIf OptCostType > optobjCostTypeEnum.optobjCostTypeOperation Then
                                 OptCostType = 0

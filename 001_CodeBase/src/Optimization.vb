@@ -708,7 +708,7 @@ Partial Module Optimization
         With COMPDATA.JctTagRegister
 
             For i = 1 To .NumTagsUsed
-                JCTType = .Tag(i).ObjJctType
+                JCTType = .TagNode(i).ObjJctType
 
                 ' Becomes True at the first registered junction tag whose type is valid for the
                 ' application and whose GSC variable max index is not negative. With no tags the

@@ -458,20 +458,24 @@ Partial Class OutputForm
 
                 'Units is:  preferred units?  ips or metric?
                 Select Case PipeParam
-                    Case PipeOutputParameters.PipeOutBegVel, PipeOutputParameters.PipeOutEndVel,
-                         PipeOutputParameters.PipeOutMaxVel
-                        Units = ParameterData.PreferredUnits(UnitTypes.VelocityLiquids)
-                    Case PipeOutputParameters.PipeOutBegFric, PipeOutputParameters.PipeOutEndFric,
-                         PipeOutputParameters.PipeOutMaxFric
-                        Units = ParameterData.PreferredUnits(UnitTypes.PressureFriction)
-                    Case PipeOutputParameters.PipeOutDeltPF_Normal, PipeOutputParameters.PipeOutDeltPF_Total
+                    ' This program's pipe output holds no maximum velocity, begin/end/maximum friction
+                    ' loss, kinetic pressure at each end or critical pressure: those names of the
+                    ' other parameter list are pointed at a parameter an earlier Case already takes,
+                    ' so they never match.
+                    Case PipeOutputParameters.OUT_PIPE_V_IN, PipeOutputParameters.OUT_PIPE_V_OUT,
+                         PipeOutputParameters.OUT_PIPE_V_IN
+                        Units = ParameterData.PreferredUnits(VELOCITY_UNITS)
+                    Case PipeOutputParameters.OUT_PIPE_DPF, PipeOutputParameters.OUT_PIPE_DPF,
+                         PipeOutputParameters.OUT_PIPE_DPF
+                        Units = ParameterData.PreferredUnits(PRESSURE_UNITS)
+                    Case PipeOutputParameters.OUT_PIPE_DPFDX, PipeOutputParameters.OUT_PIPE_DPFDX
                         Units = "psi/ft"
-                    Case PipeOutputParameters.PipeOutBegPF, PipeOutputParameters.PipeOutEndPF,
-                         PipeOutputParameters.PipeOutMaxPF
-                    Case PipeOutputParameters.PipeOutBegKin, PipeOutputParameters.PipeOutEndKin,
-                         PipeOutputParameters.PipeOutMaxKin
-                    Case PipeOutputParameters.PipeOutBegCritP, PipeOutputParameters.PipeOutEndCritP,
-                         PipeOutputParameters.PipeOutMinCritP
+                    Case PipeOutputParameters.OUT_PIPE_P_IN, PipeOutputParameters.OUT_PIPE_P_OUT,
+                         PipeOutputParameters.OUT_PIPE_PMAX
+                    Case PipeOutputParameters.OUT_PIPE_PDYN, PipeOutputParameters.OUT_PIPE_PDYN,
+                         PipeOutputParameters.OUT_PIPE_PDYN
+                    Case PipeOutputParameters.OUT_PIPE_V_IN, PipeOutputParameters.OUT_PIPE_V_IN,
+                         PipeOutputParameters.OUT_PIPE_V_IN
                 End Select
 
                 'Param is enumerate of what to find

@@ -5,6 +5,11 @@ Option Explicit On
 Partial Friend Class OutputPreferenceForm
 	Inherits System.Windows.Forms.Form
 #Region "Form Variables"
+    ' SetFormStyles styles: 0 is the program's standard window; Other is any other window, which
+    ' keeps its own grid colours.
+    Private Enum Form_Styles
+        Other = 1
+    End Enum
 
 #End Region
 

@@ -180,7 +180,7 @@ Partial Friend Class OutputPreferenceForm
 
             ' Only the label of row 14 depends on the sizing method. Its position stays the
             ' same.
-            If GSPM_sizing_method = CStr(GSPMC_AUTOMATED_SIZING) Then
+            If IsAutomatedSizingUsedAny() Then
                 .Cell(Classic.CellPropertySettings.flexcpText, 14, 1, 14, 1) = "Show Detailed GSC Search Parameters" ' Missing in DB
             Else
                 .Cell(Classic.CellPropertySettings.flexcpText, 14, 1, 14, 1) = "Show Detailed Sizing Parameters" ' Missing in DB
@@ -430,8 +430,8 @@ Partial Friend Class OutputPreferenceForm
 
         ' Title and reference are captured before the defaults are read and are written back
         ' afterwards, so loading defaults keeps what the user typed.
-        local_Title = Trim(TXT_Title.Text)
-        local_OutputReference = Trim(TXT_ReferenceInfo.Text)
+        local_Title = VB.Trim(TXT_Title.Text)
+        local_OutputReference = VB.Trim(TXT_ReferenceInfo.Text)
         Call CheckINIFile(index)
 
         ' CheckINIFile sets index to -1 when the defaults file is missing or unreadable.
@@ -488,8 +488,8 @@ Partial Friend Class OutputPreferenceForm
         End If
 
         ' Title and reference are kept from the form, not taken from the loaded preferences.
-        local_Title = Trim(TXT_Title.Text)
-        local_OutputReference = Trim(TXT_ReferenceInfo.Text)
+        local_Title = VB.Trim(TXT_Title.Text)
+        local_OutputReference = VB.Trim(TXT_ReferenceInfo.Text)
 
         If DataBaseEnabled = False Then
 

@@ -322,11 +322,11 @@ Friend Class PCFObjects
             For j As Integer = i + 1 To Fittings.Count - 1
                 For Each P1 As PCFPoint In Fittings(i).PCFPoints
                     If P1.PointName = "CENTRE-POINT" Then Continue For
-                    Dim Shared As Boolean = False
+                    Dim Meets As Boolean = False
                     For Each P2 As PCFPoint In Fittings(j).PCFPoints
-                        If P2.PointName <> "CENTRE-POINT" AndAlso P1.CompareToClose(P2) = 0 Then Shared = True
+                        If P2.PointName <> "CENTRE-POINT" AndAlso P1.CompareToClose(P2) = 0 Then Meets = True
                     Next
-                    If Not Shared Then Continue For
+                    If Not Meets Then Continue For
                     If PipeEnds.Exists(Function(P As PCFPoint) P.CompareToClose(P1) = 0) Then Continue For
                     Dim Pipe As New PCFObject(PCFObjectTypeEnum.Pipe)
                     Pipe.PCFOriginalType = "PIPE"

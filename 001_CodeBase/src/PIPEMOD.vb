@@ -18,6 +18,62 @@ Module PIPEMod
         Next i
     End Function
 
+    ''' <summary>
+    ''' The Y at X on the straight line through (X1, Y1) and (X2, Y2); the mean of Y1 and Y2
+    ''' when X1 and X2 are the same.
+    ''' </summary>
+    Public Function Interpolate_Y_Variant(ByVal X As Double, ByVal X1 As Double, ByVal X2 As Double, ByVal Y1 As Double, ByVal Y2 As Double) As Double
+        If X2 = X1 Then Return (Y1 + Y2) / 2
+        Return Y1 + (Y2 - Y1) * (X - X1) / (X2 - X1)
+    End Function
+
+    ''' <summary>
+    ''' Where the line through (X1, Y1) and (X2, Y2) crosses the line through (X3, Y3) and
+    ''' (X4, Y4): XSoln and YSoln. Parallel lines leave the point (X2, Y2), the end of the first.
+    ''' </summary>
+    Public Sub InterpolateTwoLineIntersection(ByVal X1 As Single, ByVal X2 As Single, ByVal X3 As Single, ByVal X4 As Single, ByVal Y1 As Single, ByVal Y2 As Single, ByVal Y3 As Single, ByVal Y4 As Single, ByRef XSoln As Single, ByRef YSoln As Single)
+        Dim Denominator As Double
+        Dim T As Double
+
+        Denominator = CDbl(X1 - X2) * (Y3 - Y4) - CDbl(Y1 - Y2) * (X3 - X4)
+        If Denominator = 0 Then
+            XSoln = X2
+            YSoln = Y2
+            Exit Sub
+        End If
+        T = (CDbl(X1 - X3) * (Y3 - Y4) - CDbl(Y1 - Y3) * (X3 - X4)) / Denominator
+        XSoln = CSng(X1 + T * (X2 - X1))
+        YSoln = CSng(Y1 + T * (Y2 - Y1))
+    End Sub
+
+    ''' <summary>
+    ''' The width (feet) of the duct of material MatName, size MatSize and type MatType in the
+    ''' pipe material data (its first non-cylindrical dimension); 0 when there is no such entry.
+    ''' </summary>
+    Public Function GetMaterialDuctWidth_Feet(ByVal MatName As String, ByVal MatSize As String, ByVal MatType As String) As Single
+        Dim NameIndex, SizeIndex, TypeIndex As Integer
+        GetPipeMST(MatName, MatSize, MatType, NameIndex, SizeIndex, TypeIndex)
+        If TypeIndex <= 0 Then Return 0
+        With COMPDATA.PipeMaterialList(NameIndex).PipeSize(SizeIndex).PipeType(TypeIndex)
+            If Not UnitsExist(.NonCylinder1Units) Then Return 0
+            Return .NonCylinder1 * UNITS.Convert_To_Feet(.NonCylinder1Units)
+        End With
+    End Function
+
+    ''' <summary>
+    ''' The height (feet) of the duct, from its second non-cylindrical dimension, as
+    ''' GetMaterialDuctWidth_Feet.
+    ''' </summary>
+    Public Function GetMaterialDuctHeight_Feet(ByVal MatName As String, ByVal MatSize As String, ByVal MatType As String) As Single
+        Dim NameIndex, SizeIndex, TypeIndex As Integer
+        GetPipeMST(MatName, MatSize, MatType, NameIndex, SizeIndex, TypeIndex)
+        If TypeIndex <= 0 Then Return 0
+        With COMPDATA.PipeMaterialList(NameIndex).PipeSize(SizeIndex).PipeType(TypeIndex)
+            If Not UnitsExist(.NonCylinder2Units) Then Return 0
+            Return .NonCylinder2 * UNITS.Convert_To_Feet(.NonCylinder2Units)
+        End With
+    End Function
+
     ' Pipe geometries (CPipe.Geometry), as GlobalMod.PipeGeomEnum; a pipe given by flow area and
     ' hydraulic diameter is non-cylindrical.
     Public Enum geometryEnum
@@ -1797,13 +1853,11 @@ Module PIPEMod
 		Dim LocalMSTString As String = ""
 		Dim FirstItem As Boolean = True
 		NumInsItems = NumCustomInsulations
-		With COMPDATA
-			Dim InsulationObj As CInsulation
-			For i = 1 To NumInsItems     'Assumes some offset in first val
-				InsulationObj = .CustomInsulationObj(i)
-				ItemString(i) = InsulationObj.Name
-			Next i
-		End With
+		Dim InsulationObj As CInsulation
+		For i = 1 To NumInsItems     'Assumes some offset in first val
+			InsulationObj = COMPDATA.CustomInsulationObj(i)
+			ItemString(i) = InsulationObj.Name
+		Next i
 
 		' Names are sorted, then joined with "|", as in "Foam|Glass". With no custom insulations
 		' the result is empty.
@@ -2294,13 +2348,11 @@ Module PIPEMod
 		Dim LocalMSTString As String = ""
 		Dim FirstItem As Boolean = True
 		NumInsItems = NumCustomInsulations
-		With COMPDATA
-			Dim InsulationObj As CInsulation
-			For i = 1 To NumInsItems     'Assumes some offset in first val
-				InsulationObj = .CustomInsulationObj(i)
-				ItemString(i) = InsulationObj.Name
-			Next i
-		End With
+		Dim InsulationObj As CInsulation
+		For i = 1 To NumInsItems     'Assumes some offset in first val
+			InsulationObj = COMPDATA.CustomInsulationObj(i)
+			ItemString(i) = InsulationObj.Name
+		Next i
 
 		' Same layout as GetInsulationComboString: sorted names joined with "|", empty when there
 		' are none.

@@ -56,6 +56,11 @@ Partial Friend Class PipeForm
     Private Const SizeAndFittingIndex As Integer = CkInsulationData
     Private Const CustomInputIndex As Integer = CkCustomInsulation
 
+    ' The insulation data source that is the pipe type's insulation data sets.
+    Private Enum InsulationDataSetEnum
+        Database = CkInsulationData
+    End Enum
+
     ' Insulation types of CMB_InsulationType (GetInsulationTypeText).
     Private Const CidNone As Integer = 0
     Private Const CidExternal As Integer = 1
@@ -63,6 +68,19 @@ Partial Friend Class PipeForm
 
     ' ParameterData.PreferredUnits entry of thicknesses (diameter units, as CMB_ThicknessUnits).
     Private Const ThicknessPTypeIndex As Integer = DIAMETER_UNITS
+
+    ' Special condition of a pipe (SpecialCondition), the Tag values of the
+    ' OPT_SpecialCondition buttons.
+    Private Enum pipeSpecCondOptEnum
+        pipeSpecCondNone = 0
+        pipeSpecCondClosed = 1
+    End Enum
+
+    ' Wave speed source (WavespeedSource), the Tag values of the OPT_Wavespeed buttons.
+    Private Enum wavespeedSourceOptEnum
+        wavespeedSourceUser = 0
+        wavespeedSourceCalculated = 1
+    End Enum
 
     ' The grid heat transfer models as ConfigureHeatTransferTab names them: the pipe segment
     ' (conduction through solid layers) model and the one with a hollow outer layer and heat

@@ -26,7 +26,7 @@ Partial Friend Class PipeForm
 		
 		With PipeObj(CurrentPipeIndex)
 			
-			Call .CopyMeFrom(FormPipeObj)
+			Call .CopyMeFrom(FormPipeObj, 2)
 			
 			IsPipeDefined = .IsPipeDefined(True)
 			
@@ -78,7 +78,7 @@ Partial Friend Class PipeForm
 			
 		End If
 		
-		Call ModelChangeEffect()
+		Call ModelChangeEffect(False)
 		
 		' The pipe number is stored, not the index. Same As Previous maps it back with
 		' PipeIndexFromTag.

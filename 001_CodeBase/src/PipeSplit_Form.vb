@@ -50,6 +50,11 @@ Friend Class PipeSplit_Form
         TRB_PipePercentage.Focus()
     End Sub
 
+    ' Unit families of GetCustomDisplayUnit used here.
+    Private Enum Alternate
+        Length = LENGTH_UNITS
+    End Enum
+
     Friend Sub Setup_Form(pipeLength As Single, pipeUnits As String, pipeLosses As Single)
         If pipeUnits = "None" Then
             pipeUnits = "" 'don't show "None" on form

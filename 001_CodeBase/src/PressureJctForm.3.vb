@@ -588,6 +588,76 @@ Partial Friend Class PressureJctForm
 		
 	End Sub
 	
+	''' <summary>
+	''' Marks the Optional tab (image 4) when the design factor differs from 1; otherwise the tab
+	''' shows no image.
+	''' </summary>
+	Private Sub CheckOptionalDataOnTab()
+		On Error Resume Next
+		With TAB_Optional
+			.Text = Trim(TAB_Optional.Text)
+			If Len(TXT_DesignFactorJct.Text) > 0 AndAlso CSng(TXT_DesignFactorJct.Text) <> 1 Then
+				.ImageIndex = 4
+			Else
+				.ImageIndex = -1
+			End If
+		End With
+	End Sub
+	
+	''' <summary>
+	''' Data review and read-only scenarios: OK is hidden, Cancel becomes Close, jumping is off
+	''' and the read-only label takes OK's place.
+	''' </summary>
+	Private Sub SetupReadOnly()
+		BTN_OK.Visible = False
+		BTN_Cancel.Text = "Close"
+		BTN_Jump.Enabled = False
+		With LBL_ReadOnly
+			.Left = BTN_OK.Left
+			.Top = BTN_OK.Top
+			.Visible = True
+		End With
+	End Sub
+	
+	''' <summary>
+	''' Checks the junction number, asks for confirmation in normal usage, then takes the form's
+	''' entries into FormJctObj and commits them to JctObj(CurrentJctIndex). A False return means
+	''' nothing was committed and the dialog stays open.
+	''' </summary>
+	Private Function UnloadJctData() As Boolean
+		Dim CheckFlag As Boolean
+		
+		If EXE_Mode Then On Error Resume Next
+		
+		If CurrentJctIndex > 0 Then
+			If Len(TXT_JctNumber.Text) = 0 Then TXT_JctNumber.Text = ToSTR(JctObj(CurrentJctIndex).Number) Else Call ChkJctNum(Me, CheckFlag)
+			If CheckFlag Then Return False
+		End If
+		
+		If FormUsage = specwinUsageEnum.specwinUsageNormal Then
+			If UserCancelCheck(False) Then Return False
+		End If
+		
+		Call Transfer_PressureJct_Data()
+		JctObj(CurrentJctIndex).CopyMeFrom(FormJctObj, 2)
+		If FormUsage = specwinUsageEnum.specwinUsageNormal Then DoFinalJctSpecXfer(CurrentJctIndex)
+		
+		Return True
+	End Function
+	
+	Private Sub BTN_OK_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_OK.Click
+		If EXE_Mode Then On Error Resume Next
+		If Not UnloadJctData() Then Exit Sub
+		Me.DialogResult = System.Windows.Forms.DialogResult.OK
+		Me.Close()
+	End Sub
+	
+	Private Sub BTN_Cancel_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Cancel.Click
+		Cancelled = True
+		Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
+		Me.Close()
+	End Sub
+	
 	Private Sub ToggleHighlightTwice()
 		If LoadFlag = False Then
 			PressureJctForm_KeyDown(Me, New System.Windows.Forms.KeyEventArgs(System.Windows.Forms.Keys.F2))

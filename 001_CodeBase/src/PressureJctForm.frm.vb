@@ -4,6 +4,12 @@ Partial Friend Class PressureJctForm
     Implements iCommonJunctionForm
     Implements iCommonJunctionTransientform
 
+    ' InitialPressureType of a junction whose initial pressure is the known pressure entered
+    ' (1, the pressure option; 0 is head).
+    Private Enum InitialPressureTypeEnum
+        initpressureknown = 1
+    End Enum
+
     Private Sub Transfer_PressureJct_Data()
 
         ' In EXE mode, any conversion or assignment below that fails is skipped and the transfer

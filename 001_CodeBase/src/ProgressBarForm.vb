@@ -8,12 +8,24 @@ Public Class ProgressBarForm
         Me.CenterToParent()
     End Sub
 
-    Friend Sub SetUpProgressBarForm(ByVal FormTitle As String, ByVal InitialInfoLabelText As String, Optional ByVal ProgressBarMaxValue As Integer = 100)
+    ' True once the user pressed the Cancel button that ShowCancel adds.
+    Friend Property Cancelled As Boolean
+
+    Friend Sub SetUpProgressBarForm(ByVal FormTitle As String, ByVal InitialInfoLabelText As String, Optional ByVal ProgressBarMaxValue As Integer = 100, Optional ByVal ShowCancel As Boolean = False)
         Me.Text = FormTitle
         LBL_InfoText.Text = InitialInfoLabelText
         ProgBar.Maximum = ProgressBarMaxValue
         ProgBar.Value = 0
         ProgBar.Enabled = True
+        Cancelled = False
+        If ShowCancel Then
+            Dim BTN_Cancel As New Button With {.Text = "Cancel"}
+            BTN_Cancel.Top = ProgBar.Bottom + 8
+            BTN_Cancel.Left = CInt(ClientSize.Width / 2 - BTN_Cancel.Width / 2)
+            AddHandler BTN_Cancel.Click, Sub() Cancelled = True
+            Controls.Add(BTN_Cancel)
+            If ClientSize.Height < BTN_Cancel.Bottom + 8 Then ClientSize = New Size(ClientSize.Width, BTN_Cancel.Bottom + 8)
+        End If
     End Sub
 
     Friend Sub ResetProgressBar()

@@ -61,4 +61,32 @@ Module PropertyFormsCommon
         MsgBox("An unexpected error occurred in " & RoutineName & ":" & vbCrLf & Err.Description, MsgBoxStyle.Exclamation, AFTAppName)
     End Sub
 
+    ''' <summary>
+    ''' Fills a unit list with the torque units (family TORQUE_UNITS), as the other Load_*_Units.
+    ''' </summary>
+    Public Sub Load_Torque_Units(ByRef Combo As AFTComboBox)
+        LoadUnitsInControl(Combo, TORQUE_UNITS)
+    End Sub
+
+    ''' <summary>
+    ''' Clears the Selected flag of every pipe (objtypePipe) or junction output parameter, before
+    ''' a parameter list is filled anew.
+    ''' </summary>
+    Public Sub ClearOutParamSelected(ByVal ObjType As objtypesEnum)
+        Dim ParamIndex As Integer
+
+        If ObjType = objtypesEnum.objtypePipe Then
+            If PipeOutputParams Is Nothing Then Exit Sub
+            For ParamIndex = 0 To UBound(PipeOutputParams)
+                If PipeOutputParams(ParamIndex) IsNot Nothing Then PipeOutputParams(ParamIndex).Selected = False
+            Next ParamIndex
+        Else
+            If JctOutputParams Is Nothing Then Exit Sub
+            For ParamIndex = 0 To UBound(JctOutputParams)
+                If JctOutputParams(ParamIndex) IsNot Nothing Then JctOutputParams(ParamIndex).Selected = False
+            Next ParamIndex
+        End If
+
+    End Sub
+
 End Module

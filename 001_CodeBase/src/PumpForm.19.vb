@@ -412,6 +412,20 @@ Partial Friend Class PumpForm
         UpdatePumpCurveGraph(0)
     End Sub
 
+    ''' <summary>
+    ''' A new impeller ratio or trimmed diameter redraws the pump curve, which is scaled by it;
+    ''' not while the form loads or with no configuration selected.
+    ''' </summary>
+    Private Sub TXT_ImpellerRatio_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        If LoadFlag Or FormJctObj.JPump.CurrentConfig <= 0 Then Exit Sub
+        UpdatePumpCurveGraph(0)
+    End Sub
+
+    Private Sub TXT_ImpellerTrim_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        If LoadFlag Or FormJctObj.JPump.CurrentConfig <= 0 Then Exit Sub
+        UpdatePumpCurveGraph(0)
+    End Sub
+
     Private Sub LST_DesignAlerts_ItemCheck(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ItemCheckEventArgs) Handles LST_DesignAlerts.ItemCheck
         Dim DASetting As Integer
         Dim DAIndex As Integer

@@ -210,6 +210,57 @@ Module PUMPMod
         Return rootEnum.RootMultiple
     End Function
 
+    ' The speed (a fraction of the curve's speed) at which the pump of junction JctIndex runs its
+    ' steady operating point: by the affinity laws a pump at speed s gives s^2 H(Q / s), so s is
+    ' found, by halving between 1% and 200%, where that equals the steady rise of one pump at its
+    ' steady flow. ConfigIndex 0 uses the current configuration. 1 when the pump has no curve or
+    ' no steady flow, or the point cannot be reached in that range.
+    Function CalcCtrlPumpSpeed(ByVal JctIndex As Integer, ByVal ConfigIndex As Integer) As Single
+        Dim Consts() As Single
+        Dim NumConsts As Integer
+        Dim Density As Double
+        Dim Flow As Double
+        Dim Target As Double
+        Dim Lower As Double = 0.01
+        Dim Upper As Double = 2.0#
+        Dim Middle As Double
+        Dim i As Integer
+
+        CalcCtrlPumpSpeed = 1
+        If JctIndex <= 0 Then Exit Function
+        With JctObj(JctIndex).JPump
+            If ConfigIndex <= 0 Then ConfigIndex = .CurrentConfig
+            If ConfigIndex < 1 Or ConfigIndex > .NumConfigs Then Exit Function
+            NumConsts = .PumpConfig(ConfigIndex).NumCurveFitConsts
+            If NumConsts < 1 Then Exit Function
+            ReDim Consts(NumConsts - 1)
+            For i = 0 To NumConsts - 1
+                Consts(i) = .PumpConfig(ConfigIndex).CurveFitConstantSolver(i)
+            Next i
+            Density = .getDensity(0)
+            If Density <= 0 Or .SteadyFlowOnePump <= 0 Then Exit Function
+            ' The curve's flow and rise in its own terms: volumetric flow for flow type 0, feet of
+            ' fluid for a head curve (pressure type 0).
+            If .FlowType = 0 Then Flow = .SteadyFlowOnePump / Density Else Flow = .SteadyFlowOnePump
+            If .PressureType = 0 Then Target = .SteadyPressureRise * 144.0# / Density Else Target = .SteadyPressureRise
+        End With
+
+        If AffinityRise(Consts, NumConsts, Flow, Lower) > Target Or AffinityRise(Consts, NumConsts, Flow, Upper) < Target Then Exit Function
+        For i = 1 To 60
+            Middle = (Lower + Upper) / 2
+            If AffinityRise(Consts, NumConsts, Flow, Middle) < Target Then Lower = Middle Else Upper = Middle
+        Next i
+        CalcCtrlPumpSpeed = CSng((Lower + Upper) / 2)
+    End Function
+
+    Private Function AffinityRise(ByVal Consts() As Single, ByVal NumConsts As Integer, ByVal Flow As Double, ByVal Speed As Double) As Double
+        Dim Rise As Double = 0
+        For i As Integer = NumConsts - 1 To 0 Step -1
+            Rise = Rise * (Flow / Speed) + Consts(i)
+        Next i
+        Return Rise * Speed ^ 2
+    End Function
+
     ''' <summary>
     ''' Slope at X of the polynomial Consts(0) + Consts(1) X + ... + Consts(Order) X^Order.
     ''' </summary>

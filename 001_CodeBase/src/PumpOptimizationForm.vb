@@ -371,7 +371,7 @@ Friend Class PumpOptimizationForm
             With JctPump(j).JPump
                 ' ConstraintIndex returns 0 when the pump does not use this set, so only pumps
                 ' that reference the old name are renamed.
-                i = .ConstraintIndex(aFind)
+                i = .GetConstraintIndexForJunction(aFind)
                 If i > 0 Then .RenameConstraint(i, aName)
             End With
         Next j

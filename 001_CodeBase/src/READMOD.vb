@@ -1075,4 +1075,19 @@ NoValue:
             Return False
         End Try
     End Function
+    ' Set when a model read is to stop at its next missing line instead of passing over it.
+    Public AbortRead As Boolean
+
+    ' Shows the errors a read collected (ErrText) to the user, in front of the program's window
+    ' (AppHook, when there is one).
+    Public Sub DisplayErrors(ByVal AppHook As Object, ByVal ErrText As String)
+        If String.IsNullOrEmpty(ErrText) Then Exit Sub
+        WriteDebugLineToFile(ErrText)
+        If TypeOf AppHook Is IWin32Window Then
+            MessageBox.Show(CType(AppHook, IWin32Window), ErrText, AFTAppName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+        Else
+            MsgBox(ErrText, MsgBoxStyle.Exclamation, AFTAppName)
+        End If
+    End Sub
+
 End Module

@@ -98,10 +98,10 @@ Partial Module RENVEVIAGraphFunctions
                 ' A pipe missing from the output file ends the call with an empty list, since
                 ' series are only built after the walk; no partial series are returned.
                 If PipeIndex = 0 Then Return ListOfProfileSeries
-                TotalPipeLen = xConversionFactor * TransOutFile.GetPipeInputValue(PipeIndex, TransientOutputFile.PipeInputDataEnum.pipeinputLenTotFeet)
+                TotalPipeLen = xConversionFactor * TransOutFile.GetPipeInputValue(PipeIndex, CTransientOutput.PipeInputDataEnum.pipeinputLenTotFeet)
                 If Common_Mod.GetAppNumber = 1 OrElse Common_Mod.GetAppNumber = 9 AndAlso PipeObj(PipeIdx).NumLengthSegments > 1 AndAlso FORMMDI.AnalysisType = GlobalDeclarations.analysisTypeEnum.analysisTypeSteady Then
                     If AddScenarioText Then
-                        NumPipeSections = TransOutFile.GetPipeInputValue(PipeIndex, TransientOutputFile.PipeInputDataEnum.pipeinputNumLenSegs)
+                        NumPipeSections = TransOutFile.GetPipeInputValue(PipeIndex, CTransientOutput.PipeInputDataEnum.pipeinputNumLenSegs)
                     Else
                         NumPipeSections = PipeObj(PipeIdx).NumLengthSegments
                     End If
@@ -161,7 +161,7 @@ Partial Module RENVEVIAGraphFunctions
                                     End If
                                 Else
                                     If AddScenarioText Then
-                                        Length = ((TransOutFile.GetPipeInputValue(PipeIndex, TransientOutputFile.PipeInputDataEnum.pipeinputLenTotFeet)) - TransOutFile.GetPipeCumLengthToSeg(PipeIndex, SectionIndex)) * xConversionFactor + CurrentTotalLength
+                                        Length = ((TransOutFile.GetPipeInputValue(PipeIndex, CTransientOutput.PipeInputDataEnum.pipeinputLenTotFeet)) - TransOutFile.GetPipeCumLengthToSeg(PipeIndex, SectionIndex)) * xConversionFactor + CurrentTotalLength
                                     Else
                                         Length = ((PipeObj(PipeIdx).LengthTotalFeet) - PipeObj(PipeIdx).LengthCumulative(SectionIndex)) * xConversionFactor + CurrentTotalLength
                                     End If
@@ -180,11 +180,11 @@ Partial Module RENVEVIAGraphFunctions
 
                         LoadArrowPressureAmbientTransValues = False
                         If FORMMDI.AnalysisType = GlobalDeclarations.analysisTypeEnum.analysisTypeSteady Or FORMMDI.AnalysisType = GlobalDeclarations.analysisTypeEnum.analysisTypeTransientXTS Then
-                            If ParamInfo.ParameterID = transFilePipeEnum.pipetransUtemp Or ParamInfo.ParameterID = transFilePipeEnum.pipetransUtime Then
+                            If ParamInfo.ParameterID = GraphProfileEnum.GraphProfilePressureStagnation Or ParamInfo.ParameterID = GraphProfileEnum.GraphProfilePressureStatic Then
                                 LoadArrowPressureAmbientTransValues = True
                             End If
                         Else
-                            If ParamInfo.ParameterID = transFilePipeEnum.pipetransXTemp Or ParamInfo.ParameterID = transFilePipeEnum.pipetransXTime Then
+                            If ParamInfo.ParameterID = GraphProfileEnum.GraphProfilePressureStagnation Or ParamInfo.ParameterID = GraphProfileEnum.GraphProfilePressureStatic Then
                                 LoadArrowPressureAmbientTransValues = True
                             End If
                         End If
@@ -194,7 +194,7 @@ Partial Module RENVEVIAGraphFunctions
                                 Dim PAmbient As Single
                                 If SystemData.AmbientPressureVariation = AmbientPressureVariationEnum.ConstantPressure Then
                                     If AddScenarioText Then
-                                        PAmbient = TransOutFile.GetPAmbientTransValue
+                                        PAmbient = TransOutFile.GetPAmbientTransValue(0.0F)
                                     Else
                                         PAmbient = SystemData.PAmbientPSIA
                                     End If
@@ -286,7 +286,7 @@ Partial Module RENVEVIAGraphFunctions
                             If YValue <= Common_Mod.GetSpecialOutputFlags(0, True) Then
                                 YValue = Single.NaN
                             Else
-                                If ParamInfo.ParameterID = transFilePipeEnum.pipetransUtemp Or ParamInfo.ParameterID = transFilePipeEnum.pipetransUtime Then
+                                If ParamInfo.ParameterID = GraphProfileEnum.GraphProfilePressureStagnation Or ParamInfo.ParameterID = GraphProfileEnum.GraphProfilePressureStatic Then
                                     YValue = ArrowProfilePressureConversion(ParamInfo.YUnits, YValue, AddScenarioText)
                                 End If
                             End If
@@ -308,7 +308,7 @@ Partial Module RENVEVIAGraphFunctions
                             If YValue <= Common_Mod.GetSpecialOutputFlags(0, True) Then
                                 YValue = Single.NaN
                             Else
-                                If ParamInfo.ParameterID = transFilePipeEnum.pipetransUtemp Or ParamInfo.ParameterID = transFilePipeEnum.pipetransUtime Then
+                                If ParamInfo.ParameterID = GraphProfileEnum.GraphProfilePressureStagnation Or ParamInfo.ParameterID = GraphProfileEnum.GraphProfilePressureStatic Then
                                     YValue = ArrowProfilePressureConversion(ParamInfo.YUnits, YValue, AddScenarioText)
                                 End If
                             End If
@@ -333,7 +333,7 @@ Partial Module RENVEVIAGraphFunctions
                         ' Here a missing pipe only stops the walk; points gathered for earlier
                         ' pipes are kept.
                         If NumberTransPipeIndex = 0 Then Exit For
-                        Dim TotalPipeLength As Single = xConversionFactor * TransOutFile.GetPipeInputValue(NumberTransPipeIndex, TransientOutputFile.PipeInputDataEnum.pipeinputLenTotFeet)
+                        Dim TotalPipeLength As Single = xConversionFactor * TransOutFile.GetPipeInputValue(NumberTransPipeIndex, CTransientOutput.PipeInputDataEnum.pipeinputLenTotFeet)
                         ' A pipe with no axial points gives -1, so the loop is skipped and the
                         ' pipe adds no length to CurrentTotalLength.
                         Dim LastPipeSectionIndex As Integer = TransOutFile.GetNumAxPointsForPipe(NumberTransPipeIndex, 0, TimeStep) - 1
@@ -364,12 +364,12 @@ Partial Module RENVEVIAGraphFunctions
 
                             Dim ParamValuePair As Tuple(Of Single, Single) = GetProfileParamValuePair(ValueType, ParamInfo.ParameterID, Offset, Factor, NumberTransPipeIndex, PipeIndex, PipeNumber, xx, LastPipeSectionIndex, Not AddScenarioText, TimeStep:=TimeStep)
                             If Not Single.IsNaN(ParamValuePair.Item1) Then
-                                If ParamInfo.ParameterID = transFilePipeEnum.pipetransUtemp Or ParamInfo.ParameterID = transFilePipeEnum.pipetransUtime Then
+                                If ParamInfo.ParameterID = GraphProfileEnum.GraphProfilePressureStagnation Or ParamInfo.ParameterID = GraphProfileEnum.GraphProfilePressureStatic Then
                                     ParamValuePair = Tuple.Create(ArrowProfilePressureConversion(ParamInfo.YUnits, ParamValuePair.Item1, AddScenarioText), ParamValuePair.Item2)
                                 End If
                             End If
                             If Not Single.IsNaN(ParamValuePair.Item2) Then
-                                If ParamInfo.ParameterID = transFilePipeEnum.pipetransUtemp Or ParamInfo.ParameterID = transFilePipeEnum.pipetransUtime Then
+                                If ParamInfo.ParameterID = GraphProfileEnum.GraphProfilePressureStagnation Or ParamInfo.ParameterID = GraphProfileEnum.GraphProfilePressureStatic Then
                                     ParamValuePair = Tuple.Create(ParamValuePair.Item1, ArrowProfilePressureConversion(ParamInfo.YUnits, ParamValuePair.Item2, AddScenarioText))
                                 End If
                             End If
@@ -515,7 +515,7 @@ Partial Module RENVEVIAGraphFunctions
                     If ValueType = paramValEnum.paramValSteadyState And isCurrentScenario Then
                         ' Sized 0 to PipeIndex so that Values(PipeIndex) is in range.
                         Dim Values(PipeIndex) As Double
-                        Dim Units As String = "", Averaged As Boolean = False, InSeconds As Boolean = False
+                        Dim Units As String = "", Averaged As Boolean = False, InSeconds As Boolean = False, UseOutputFileOnly As Boolean = False
                         GetPipeOutputVars(Values, SS, Units, PipeIndex, Averaged, InSeconds, TimeStep, UseOutputFileOnly)
                         FirstPair = Values(PipeIndex)
                     Else
@@ -526,7 +526,7 @@ Partial Module RENVEVIAGraphFunctions
                     Dim SS As Integer = PipeProfileParameters(ParamID).OutletPipeOutputType
                     If ValueType = paramValEnum.paramValSteadyState And isCurrentScenario Then
                         Dim Values(PipeIndex) As Double
-                        Dim Units As String = "", Averaged As Boolean = False, InSeconds As Boolean = False
+                        Dim Units As String = "", Averaged As Boolean = False, InSeconds As Boolean = False, UseOutputFileOnly As Boolean = False
                         GetPipeOutputVars(Values, SS, Units, PipeIndex, Averaged, InSeconds, TimeStep, UseOutputFileOnly)
                         FirstPair = Values(PipeIndex)
                     Else

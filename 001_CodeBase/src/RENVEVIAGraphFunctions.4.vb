@@ -10,7 +10,7 @@ Partial Module RENVEVIAGraphFunctions
 
 		Friend PumpIndex As Integer
 		Friend PumpObj As CJctCommon
-		Friend PumpConfig As PumpConfig
+		Friend PumpConfig As CPumpConfiguration
 		Friend FactorFlow, FactorDp As Single
 		Friend HToP As Single
 		Friend FactorFlowToMDot As Single
@@ -398,7 +398,7 @@ Partial Module RENVEVIAGraphFunctions
 			For Each PumpTag In Me.IgnoreControlValveByTag.Keys
 				Dim Pindex As Integer = JctIndexFromTag(PumpTag)
 				CreateControlValveRestorationPoints.Add(PumpTag, New CJctCommon)
-				CreateControlValveRestorationPoints(PumpTag).InitializeJctType(objtypesEnum.husky_in)
+				CreateControlValveRestorationPoints(PumpTag).InitializeJctType(objtypesEnum.control_valve)
 				CreateControlValveRestorationPoints(PumpTag).ThisIsATempObj = True
 				CreateControlValveRestorationPoints(PumpTag).CopyMeFrom(JctObj(Pindex), objtypesEnum.control_valve)
 			Next

@@ -51,7 +51,7 @@ Partial Module RENVEVIAGraphFunctions
 				' compute section here, and the flag keeps the label saying Outlet.
 				If pipeStation < 0 Then 'Outlet pressure station is returned as a negative number.. convert it to the actual output station now
 					IsOutletPressureStation = True
-					pipeStation = TransOutFile.PipeNumComputeSec(FORMGraph.GraphGrTransObj.TransOutInfoPipes(ScenarioIndex)(pipeNum))
+					pipeStation = TransOutFile.PipeNumComputeSec(TransOutFile.GetObjIndexFromTag(TransObjTypeEnum.TransObjTypePipe, pipeNum))
 				End If
 
 				Dim Temp(1) As Single
@@ -72,7 +72,7 @@ Partial Module RENVEVIAGraphFunctions
 					If ParamInfo.ParameterID = TransientOutputPipeIntegerParameterIds.laminarFlowParam Then
 						' Values at or below the GetSpecialOutputFlags threshold are flags, not
 						' data, so no converted value is produced for them.
-						If Temp(j) > GetSpecialOutputFlags() Then
+						If Temp(j) > GetSpecialOutputFlags(0, True) Then
 							ConvValueOK = True
 						Else
 							ConvValueOK = False
@@ -248,7 +248,7 @@ Partial Module RENVEVIAGraphFunctions
 		End If
 
 		Dim ObjType As TransObjTypeEnum
-		Dim OutputParam As OutputParameter
+		Dim OutputParam As COutputParam
 		Dim IsPipeParam As Boolean = False
 
 		Select Case Instruction.TransientXTSObjType
@@ -339,7 +339,7 @@ Partial Module RENVEVIAGraphFunctions
 			For j As Integer = 1 To NumPoints
 				Dim convVal As Single
 				' Flagged values become NaN so the chart shows a gap instead of a false point.
-				If Temp(j) > GetSpecialOutputFlags() Then
+				If Temp(j) > GetSpecialOutputFlags(0, True) Then
 					convVal = Param_Offset + Param_Multiplier * Temp(j)
 				Else
 					convVal = Single.NaN
@@ -352,7 +352,7 @@ Partial Module RENVEVIAGraphFunctions
 			Dim seriesName As String = ""
 			If AddScenarioText Then seriesName &= ComponentData.ScenarioMgr.Scenario(ScenarioIndex).Name & " - "
 			seriesName &= ParamInfo.ParameterName
-			seriesName &= If(Not IsPipeParam, " - " & LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Junction") & " " & ObjectNumOrStation & If(GetJctTypeFromName(JctObj(objIndex).Name) = JctTypeEnum.JctTypeDefault, " " & AddParen(JctObj(objIndex).Name), ""),
+			seriesName &= If(Not IsPipeParam, " - " & LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Junction") & " " & ObjectNumOrStation & If(GetJctTypeFromName(JctObj(objIndex).Name) = JunctionTypeEnum.NO_TYPE, " " & AddParen(JctObj(objIndex).Name), ""),
 							 " - " & LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Pipe") & " " & ObjectNumOrStation & If(PipeObj(objIndex).Name <> "Pipe", " " & AddParen(PipeObj(objIndex).Name), ""))
 			Dim newSeries As New RENVEVIASeries(seriesName, ListX, ListY, ParamInfo, _
 				 Instruction.GraphType, YAxisNum)
@@ -369,7 +369,7 @@ Partial Module RENVEVIAGraphFunctions
 		'Get the file open
 		If OpenFile OrElse Not (TransOutFile.FileIsOpen) Then
 			CloseMSOutputFiles()
-			TransOutFile.OpenFile(False, ScenarioIndex, False, False)
+			TransOutFile.OpenFile(False, ScenarioIndex, False)
 		End If
 
 

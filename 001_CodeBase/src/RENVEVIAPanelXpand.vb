@@ -151,13 +151,21 @@ Public Class RENVEVIAPanelXpand
             Return mIsExpanded
         End Get
         Set(value As Boolean)
+            Dim Changed As Boolean = (value <> mIsExpanded)
             mIsExpanded = value
             If mHeaderBar IsNot Nothing Then PlaceHeader()
             SetHeight()
             Invalidate()
             If Parent IsNot Nothing Then ExpandAllPanels(Parent, False)
+            If Changed Then
+                If value Then RaiseEvent PanelExpanded(Me) Else RaiseEvent PanelContracted(Me)
+            End If
         End Set
     End Property
+
+    ' Raised when the panel opens or closes.
+    Public Event PanelExpanded(ByVal p As RENVEVIAPanelXpand)
+    Public Event PanelContracted(ByVal p As RENVEVIAPanelXpand)
 
     ''' <summary>
     ''' The height of the open panel when it does not fill its container.

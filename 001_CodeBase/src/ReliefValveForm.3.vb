@@ -52,7 +52,7 @@ Partial Friend Class ReliefValveForm
         LoadFlag = True
         With CustomJctObj(CustomIndex)
 
-            .SetUpCustomData()
+            .SetUpCustomData(0)
             FormJctObj.SetInternalToCustomJct(CustomJctObj(CustomIndex))
             FormJctObj.CustomName = CustomJctObj(CustomIndex).CustomName
             TransferOptimizationData()

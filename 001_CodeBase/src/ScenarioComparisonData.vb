@@ -26,7 +26,7 @@ Friend Class ScenarioComparisonData
         ''' </summary>
         ''' <param name="PipeTag"></param>
         ''' <remarks></remarks>
-        Friend Sub New(ByVal PipeTag As Integer, ByVal PipeParametersToShow As List(Of Integer), ByVal iScenario As Integer, ByVal RawDataSets As Dictionary(Of Integer, RawDataSet))
+        Friend Sub New(ByVal PipeTag As Integer, ByVal PipeParametersToShow As List(Of Integer), ByVal iScenario As Integer, ByVal RawDataSets As Dictionary(Of Integer, CRawDataSet))
             Dim iPipe As Integer
 
             'Get Data string from scenario
@@ -48,8 +48,8 @@ Friend Class ScenarioComparisonData
                 'Grab data for each of the designated parameters in the given index listing
                 For Each iAppNumber As Integer In PipeParametersToShow
                     Dim TempObjValue As Object = Pipe.GetMDParameterValue(iAppNumber, -1)
-                    If TypeOf (TempObjValue) Is Tuple(Of String, RawDataSet) Then
-                        Dim TempTuple As Tuple(Of String, RawDataSet) = TempObjValue
+                    If TypeOf (TempObjValue) Is Tuple(Of String, CRawDataSet) Then
+                        Dim TempTuple As Tuple(Of String, CRawDataSet) = TempObjValue
                         ' The data set is replaced by its key before the tuple is stored. With 3
                         ' sets already shared, this value becomes (label, 4) and the set is stored
                         ' under key 4. Both lines read Count + 1 before the set is added, so they
@@ -68,7 +68,7 @@ Friend Class ScenarioComparisonData
             End If
 
         End Sub
-        Friend Sub New(ByVal JctTag As Integer, ByVal JctParametersToShow As Dictionary(Of JunctionTypeEnum, List(Of Integer)), ByVal iScenario As Integer, ByVal RawDataSets As Dictionary(Of Integer, RawDataSet))
+        Friend Sub New(ByVal JctTag As Integer, ByVal JctParametersToShow As Dictionary(Of JunctionTypeEnum, List(Of Integer)), ByVal iScenario As Integer, ByVal RawDataSets As Dictionary(Of Integer, CRawDataSet))
             Dim iJct As Integer
             Dim MDJctIndex As Integer
             Dim JctType As JunctionTypeEnum = -1
@@ -97,8 +97,8 @@ Friend Class ScenarioComparisonData
                 'Grab data for each of the designated parameters in the given index listing
                 For Each iAppNumber As Integer In JctParametersToShow(JctType)
                     Dim TempObjValue As Object = Jct.GetMDParameterValue(iAppNumber, JctType, -1)
-                    If TypeOf (TempObjValue) Is Tuple(Of String, RawDataSet) Then
-                        Dim TempTuple As Tuple(Of String, RawDataSet) = TempObjValue
+                    If TypeOf (TempObjValue) Is Tuple(Of String, CRawDataSet) Then
+                        Dim TempTuple As Tuple(Of String, CRawDataSet) = TempObjValue
                         ' Same keying as for pipes: the key is Count + 1, read before the set is
                         ' added.
                         IndexedData.Add(iAppNumber, Tuple.Create(TempTuple.Item1, RawDataSets.Count + 1))
@@ -118,7 +118,7 @@ Friend Class ScenarioComparisonData
         ''' Builds a single entry for one general property group. Values come from the scenario's
         ''' stored settings and not from an object data string.
         ''' </summary>
-        Friend Sub New(ByVal GeneralPropertyGroup As ScenarioCompareSelect_UC.GeneralPropertyHeaderEnum, ByVal GeneralParametersToShow As Dictionary(Of ScenarioCompareSelect_UC.GeneralPropertyHeaderEnum, List(Of Integer)), ByVal iScenario As Integer, ByVal RawDataSets As Dictionary(Of Integer, RawDataSet))
+        Friend Sub New(ByVal GeneralPropertyGroup As ScenarioCompareSelect_UC.GeneralPropertyHeaderEnum, ByVal GeneralParametersToShow As Dictionary(Of ScenarioCompareSelect_UC.GeneralPropertyHeaderEnum, List(Of Integer)), ByVal iScenario As Integer, ByVal RawDataSets As Dictionary(Of Integer, CRawDataSet))
             ' This is declared outside the loop and has no Case Else. A group with no Case below
             ' keeps the previous app number's value, or Nothing on the first one.
             Dim TempObjValue As Object
@@ -138,11 +138,11 @@ Friend Class ScenarioComparisonData
                         'Sectioning have to be addressed per scenario
                         TempObjValue = ScenarioMgr.Scenario(iScenario).GetScenarioSectioningProps.GetSectioningParameterValue(iAppNumber, iScenario)
                     Case ScenarioCompareSelect_UC.GeneralPropertyHeaderEnum.TransientControl
-                        ' TransCalcs is rebuilt from the scenario analysis type; every other
+                        ' The analysis type comes from the scenario's own stored type; every other
                         ' transient parameter is read from transient control.
-                        If iAppNumber = TransientControlStyle.TransientControlParameterID.TransCrit Then
+                        If iAppNumber = TransientControlStyle.TransientControlParameterID.TransCtrlIDArtificialTransientSettings Then
                             TempObjValue = ScenarioMgr.Scenario(iScenario).GetScenarioTransientControl.GetTransientControlParameterValue(iAppNumber, 0)
-                        ElseIf iAppNumber = TransientControlStyle.TransientControlParameterID.TransCalcs Then
+                        ElseIf iAppNumber = TransientControlStyle.TransientControlParameterID.TransCtrlAnalysisType Then
                             'Reconstruct the transient calcs types
                             TempObjValue = ScenarioMgr.Scenario(iScenario).GetScenarioAnalysisType()
                         Else
@@ -155,8 +155,8 @@ Friend Class ScenarioComparisonData
                     Case ScenarioCompareSelect_UC.GeneralPropertyHeaderEnum.Misc
                         TempObjValue = ScenarioMgr.Scenario(iScenario).GetScenarioSolutionControl.GetSolutionControlParameterValue(iAppNumber, False)
                 End Select
-                If TypeOf (TempObjValue) Is Tuple(Of String, RawDataSet) Then
-                    Dim TempTuple As Tuple(Of String, RawDataSet) = TempObjValue
+                If TypeOf (TempObjValue) Is Tuple(Of String, CRawDataSet) Then
+                    Dim TempTuple As Tuple(Of String, CRawDataSet) = TempObjValue
                     ' Same keying as for pipes: the key is Count + 1, read before the set is
                     ' added.
                     IndexedData.Add(iAppNumber, Tuple.Create(TempTuple.Item1, RawDataSets.Count + 1))
@@ -197,7 +197,7 @@ Friend Class ScenarioComparisonData
     'Inner most ditionary key: Object tag, Junction Type
     Friend ScenarioData As Dictionary(Of String, Dictionary(Of ScenarioDataGroup, Dictionary(Of Integer, ObjectComparisonData)))
     'Holds the data values for any parameters that are stored in data sets and not listed
-    Friend RawDataSets As Dictionary(Of Integer, RawDataSet)
+    Friend RawDataSets As Dictionary(Of Integer, CRawDataSet)
 
     ''' <summary>
     ''' Creates a new scenario comparison data item
@@ -214,7 +214,7 @@ Friend Class ScenarioComparisonData
         ScenarioData = New Dictionary(Of String, Dictionary(Of ScenarioDataGroup, Dictionary(Of Integer, ObjectComparisonData)))
         ' This one store is shared by every object and scenario. Keys run 1..Count only while
         ' nothing is ever removed.
-        RawDataSets = New Dictionary(Of Integer, RawDataSet)
+        RawDataSets = New Dictionary(Of Integer, CRawDataSet)
         ' A repeated scenario ID (Item2) makes ScenarioData.Add throw.
         For Each ScenarioID As Tuple(Of String, String) In ScenariosToCompare
 

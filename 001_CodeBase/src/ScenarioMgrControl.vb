@@ -736,7 +736,7 @@ Friend Class ScenarioMgrControl
     ''' FirstNode, NextNode and LastNode stays valid while records go. Every caller rebuilds the
     ''' tree afterwards.
     ''' </summary>
-    Private Sub DeleteScenarioRecursive(ByRef ScenarioIndex As Integer, ByRef DeleteChildrenOnly As Boolean, Optional ByVal DeletePFAScenarioOnly As Boolean = False)
+    Friend Sub DeleteScenarioRecursive(ByRef ScenarioIndex As Integer, ByRef DeleteChildrenOnly As Boolean, Optional ByVal DeletePFAScenarioOnly As Boolean = False)
 		Dim LocalNode As System.Windows.Forms.TreeNode = New System.Windows.Forms.TreeNode
 		Dim CurrentNode As System.Windows.Forms.TreeNode = New System.Windows.Forms.TreeNode
 		Dim TVNode_Renamed As Integer
@@ -1166,7 +1166,7 @@ Friend Class ScenarioMgrControl
         End If
 
 	End Sub
-    Private Sub LoadSelectedScenario(ByVal LocalTree As System.Windows.Forms.TreeView, ByVal UpdateCurrentScenario As Boolean)
+    Friend Sub LoadSelectedScenario(ByVal LocalTree As System.Windows.Forms.TreeView, ByVal UpdateCurrentScenario As Boolean)
         Dim nds() As System.Windows.Forms.TreeNode
 
         ' Tell the user we're loading:

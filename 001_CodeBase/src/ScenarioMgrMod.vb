@@ -44,6 +44,18 @@ Module ScenarioMgrMod
     End Enum
 
     ''' <summary>
+    ''' True while a scenario is loaded only to show its output (the output window going to another
+    ''' scenario): SetScenario then skips the archive and loads the output from the output file.
+    ''' </summary>
+    Public UseOutputFileOnly As Boolean
+
+    ''' <summary>
+    ''' Owner handed to READMOD.DisplayErrors with the scenario read errors it shows; Nothing
+    ''' (never set here) leaves the choice of window to DisplayErrors.
+    ''' </summary>
+    Public ppAppHook As Object
+
+    ''' <summary>
     ''' Deletes the file when it exists.
     ''' </summary>
     Public Sub DeleteFile(ByVal FileName As String)

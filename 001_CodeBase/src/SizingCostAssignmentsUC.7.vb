@@ -290,7 +290,7 @@ Partial Public Class SizingCostAssignmentsUC
                     End If
 
                     'now reset the link sizing in the objectives
-                    Call ResetLinksFromCustomSizeGroups(yesprompt:=True, LinkNum:=ObjectIndex, OldGroupID:=OldGroupID, NewGroupID:=NewGroupIndex)
+                    Call ResetLinksFromCustomSizeGroups(SinglePipeOnly:=True, SinglePipeIndex:=ObjectIndex, OldGroupIndex:=OldGroupID, NewGroupIndex:=NewGroupIndex)
 
                     'show the changes on the grid, including cost images for new group
                     Call ShowRowCostImages(SizingCostAssignmentsUC.sizecostTypeEnum.sizecostPipes, ObjectIndex, SelRow)
@@ -531,7 +531,7 @@ Partial Public Class SizingCostAssignmentsUC
                             End If
 
                             'now reset the link sizing in the objectives
-                            Call ResetLinksFromCustomSizeGroups(yesprompt:=True, LinkNum:=PipeID, OldGroupID:=OldGroupID, NewGroupID:=NewGroupIndex)
+                            Call ResetLinksFromCustomSizeGroups(SinglePipeOnly:=True, SinglePipeIndex:=PipeID, OldGroupIndex:=OldGroupID, NewGroupIndex:=NewGroupIndex)
 
                             'show the changes on the grid, including cost images for new group
                             Call ShowRowCostImages(SizingCostAssignmentsUC.sizecostTypeEnum.sizecostPipes, PipeID, Row)

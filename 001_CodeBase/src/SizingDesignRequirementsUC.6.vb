@@ -89,7 +89,7 @@ Partial Public Class SizingDesignRequirementsUC
                             Case constraintTypeEnum.constraintJcts
                                 ' Junction columns map to set SetColumn - 1, one lower than for
                                 ' the other kinds. MouseDown uses the same offset.
-                                If JctConstraints.IsValidConstraint(JctObj(CurObjectID).JctType, JctConstraints(SetColumn - 1).ConstraintType(1)) Then
+                                If JctConstraints.IsValidConstraint(JctObj(CurObjectID).JctType, JctConstraints.ConstraintSet(SetColumn - 1).ConstraintType(1)) Then
                                     AddObject = True
                                 Else
                                     AddObject = False

@@ -17,7 +17,7 @@ Partial Public Class SizingMethodUC
     Public WithEvents FRM_Gradient As System.Windows.Forms.GroupBox
     Public WithEvents TXT_AbsoluteFiniteDifference As System.Windows.Forms.TextBox
     Public WithEvents lbl_AbsoluteFiniteDifference As System.Windows.Forms.Label
-    Public WithEvents CMB_GradientMethod As CodeBase.AFTComboBox
+    Friend WithEvents CMB_GradientMethod As CodeBase.AFTComboBox
     Public WithEvents TXT_RelativeFiniteDifference As System.Windows.Forms.TextBox
     Public WithEvents lbl_GradientMethod As System.Windows.Forms.Label
     Public WithEvents lbl_RelativeFiniteDifference As System.Windows.Forms.Label
@@ -34,7 +34,7 @@ Partial Public Class SizingMethodUC
     Public WithEvents LBL_GARandomNumberSeed As System.Windows.Forms.Label
     Public WithEvents FRM_Population As System.Windows.Forms.GroupBox
     Public WithEvents TXT_GAPopulation As System.Windows.Forms.TextBox
-    Public WithEvents CMB_GANumDiscreteAboveOptimum As CodeBase.AFTComboBox
+    Friend WithEvents CMB_GANumDiscreteAboveOptimum As CodeBase.AFTComboBox
     Public WithEvents TXT_GAPopulationMultiplier As System.Windows.Forms.TextBox
     Public WithEvents LBL_GANumDiscreteAboveOptimum As System.Windows.Forms.Label
 

@@ -153,7 +153,7 @@ Partial Public Class SizingMethodUC
             CMB_DebugSeparator.Enabled = True
             ' OPTDEBUG holds the separator value plus one so that 0 can mean off, and one is
             ' subtracted here before the lookup. A separator value of 2 is stored as 3.
-            CMB_DebugSeparator.SelectedIndex = CMB_DebugSeparator.AFTListGetIndex(NearLong(OptimizationData.DOTCtrlData(DOTCtrlEnum.DOTCtrlOPTDEBUG).ParamVal, True) - 1)
+            CMB_DebugSeparator.SelectedIndex = CMB_DebugSeparator.AFTListGetIndex(NearInteger(OptimizationData.DOTCtrlData(DOTCtrlEnum.DOTCtrlOPTDEBUG).ParamVal, True) - 1)
         Else
             CHK_TextDebug.Checked = False
             CMB_DebugSeparator.Enabled = False

@@ -468,17 +468,17 @@ Partial Module SolveMod
     End Function
 
     ''' <summary>
-    ''' Rise across the pump or compressor junction JctIndex at mass flow Mdot (lbm/sec) from its
-    ''' curve: psid with PressureRise True, else feet of head. Speed is in percent of the curve's
-    ''' speed (-1: the junction's own speed, 100% when it has none); with ApplySpeed the affinity
-    ''' laws scale the curve (flow by the speed ratio, head by its square). The fluid density is
-    ''' that at the inlet from the last solution when UseInletDensity is set and a solution exists,
-    ''' otherwise the ideal-gas density at 14.696 psia and 527.67 deg. R. ConfigIndex picks the
-    ''' curve configuration (-1: the one in use).
+    ''' Rise across the pump or compressor junction JctIndex at mass flow Mdot (lbm/sec) from the
+    ''' curve of its configuration in use: psid with PressureRise True, else feet of head. Speed is
+    ''' in percent of the curve's speed; when it is -1 the junction's own speed is taken with
+    ''' UseJunctionSpeed, else the curve's. The affinity laws scale the curve (flow by the speed
+    ''' ratio, head by its square). Density (lbm/ft3) is the fluid's when given; -1 takes the
+    ''' density at the inlet from the last solution with UseInletDensity, and else (or before any
+    ''' solution) the ideal-gas density at 14.696 psia and 527.67 deg. R.
     ''' </summary>
-    Public Function CompressorDP(ByVal JctIndex As Integer, ByVal Mdot As Double, Optional ByVal PressureRise As Boolean = True, Optional ByVal Speed As Single = -1, Optional ByVal ApplySpeed As Boolean = True, Optional ByVal UseInletDensity As Boolean = True, Optional ByVal ConfigIndex As Integer = -1) As Single
+    Public Function CompressorDP(ByVal JctIndex As Integer, ByVal Mdot As Double, Optional ByVal PressureRise As Boolean = True, Optional ByVal Speed As Single = -1, Optional ByVal UseJunctionSpeed As Boolean = True, Optional ByVal UseInletDensity As Boolean = True, Optional ByVal Density As Single = -1) As Single
         Dim Pump As CJctPump
-        Dim Rho As Double = 0
+        Dim Rho As Double = Density
         Dim Ratio As Double = 1
         Dim Flow As Double
         Dim Head As Double
@@ -486,17 +486,17 @@ Partial Module SolveMod
         If JctIndex < 1 Or JctIndex > MaxJctIndex OrElse JctObj(JctIndex) Is Nothing Then Return 0
         Pump = JctObj(JctIndex).JPump
         If Pump Is Nothing Then Return 0
-        If ConfigIndex < 1 Then ConfigIndex = Pump.CurrentConfig
 
-        If UseInletDensity Then Rho = DensityStaticInPipe(JctObj(JctIndex).PipeIndex(1), 2)
+        If Rho <= 0 And UseInletDensity Then Rho = DensityStaticInPipe(JctObj(JctIndex).PipeIndex(1), 2)
         If Rho <= 0 Then
             If FluidRg <= 0 Then SetupFluidModel()
             Rho = 14.696 * 144.0 / (FluidRg * 527.67)
         End If
 
-        If ApplySpeed Then
-            If Speed < 0 Then Speed = Pump.Speed
-            If Speed > 0 Then Ratio = Speed / 100.0
+        If Speed > 0 Then
+            Ratio = Speed / 100.0
+        ElseIf UseJunctionSpeed And Pump.Speed > 0 Then
+            Ratio = Pump.Speed / 100.0
         End If
 
         'flow in the curve's units, at the curve's speed
@@ -505,7 +505,7 @@ Partial Module SolveMod
         Else
             Flow = Mdot / Rho * Convert_From_CFS(Pump.FlowUnits)
         End If
-        Head = Pump.CalcHeadRise(ConfigIndex, Flow / Ratio, CSng(Rho), 1.0F) * Ratio * Ratio
+        Head = Pump.CalcHeadRise(Pump.CurrentConfig, Flow / Ratio, CSng(Rho), 1.0F) * Ratio * Ratio
 
         If PressureRise Then Return CSng(Head * Rho / 144.0)
         Return CSng(Head)

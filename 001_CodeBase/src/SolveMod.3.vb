@@ -295,6 +295,12 @@ Partial Module SolveMod
         objStr.Add(S)
     End Sub
 
+    ''' <summary>The archive text of leg LegIndex of the last run: the kinds of its two ends.</summary>
+    Public Sub ArchiveLegData(ByVal LegIndex As Integer, ByRef objStr As clsString)
+        objStr.Clear()
+        objStr.Add(GetLegTypeShort(LegIndex))
+    End Sub
+
     ''' <summary>
     ''' Checks that the material of every pipe is one of the pipe materials loaded from the
     ''' databases (PipeMaterialList). When some are missing the user is told which and asked

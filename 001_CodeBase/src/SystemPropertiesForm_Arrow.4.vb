@@ -358,15 +358,15 @@ Partial Friend Class SystemPropertiesForm_Arrow
         Me.LVW_AvailableFluids.ListViewItemSorter = lvwColumnSorter
 
         'Toggle the sort order when the same column is clicked again
-        If eventArgs.Column = lvwColumnSorter.SortColumn Then
-            If lvwColumnSorter.Order = System.Windows.Forms.SortOrder.Ascending Then
-                lvwColumnSorter.Order = System.Windows.Forms.SortOrder.Descending
+        If eventArgs.Column = lvwColumnSorter.Column Then
+            If lvwColumnSorter.SortOrder = System.Windows.Forms.SortOrder.Ascending Then
+                lvwColumnSorter.SortOrder = System.Windows.Forms.SortOrder.Descending
             Else
-                lvwColumnSorter.Order = System.Windows.Forms.SortOrder.Ascending
+                lvwColumnSorter.SortOrder = System.Windows.Forms.SortOrder.Ascending
             End If
         Else
-            lvwColumnSorter.SortColumn = eventArgs.Column
-            lvwColumnSorter.Order = System.Windows.Forms.SortOrder.Ascending
+            lvwColumnSorter.Column = eventArgs.Column
+            lvwColumnSorter.SortOrder = System.Windows.Forms.SortOrder.Ascending
         End If
 
         Me.LVW_AvailableFluids.Sort()

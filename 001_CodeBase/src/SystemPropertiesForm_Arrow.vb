@@ -173,5 +173,5 @@ Partial Friend Class SystemPropertiesForm_Arrow
 	Public Cancelled As Boolean
 	
 	'Create an instance of the column sorter class
-	Private lvwColumnSorter As New CommonSort.ListViewColumnSorter
+	Private lvwColumnSorter As New ListViewColumnSorter
 End Class

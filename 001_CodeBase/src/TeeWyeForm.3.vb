@@ -506,6 +506,30 @@ Partial Friend Class TeeWyeForm
     ''' Validates the dialog, asks for confirmation in normal usage, then copies the buffer into the
     ''' model. Returns False, with the model untouched, if validation fails or the user cancels.
     ''' </summary>
+    ''' <summary>
+    ''' Checks the entries before the data is taken: the junction number, the initial pressure and
+    ''' temperature and the design factor (above zero). Any failing check leaves the dialog open.
+    ''' </summary>
+    Private Function DataOnCloseOK() As Boolean
+        Dim CheckFlag As Boolean
+
+        If EXE_Mode Then On Error Resume Next
+        DataOnCloseOK = True
+
+        CloseFormFlag = True
+        CheckFlag = False
+        If CurrentJctIndex > 0 Then
+            If Len(TXT_JctNumber.Text) = 0 Then TXT_JctNumber.Text = ToSTR(JctObj(CurrentJctIndex).Number) Else Call ChkJctNum(Me, CheckFlag)
+        End If
+        Call CheckSpecWinPressure(TXT_InitialPressure, CMB_InitialPressureUnits, "Initial pressure", CheckFlag, OPT_InitialPressure_Pressure.Checked)
+        Call CheckSpecWinTemperature(TXT_InitialTemperature, CMB_InitialTemperatureUnits, CheckFlag)
+        Call CheckParameterMagnitude(TXT_DesignFactorJct, "Design Factor", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, CheckFlag, False)
+
+        If Not CloseFormFlag Then CheckFlag = True
+        If CheckFlag = True Then DataOnCloseOK = False
+
+    End Function
+
     Private Function UnloadJctData() As Boolean
         If EXE_Mode = True Then
             On Error Resume Next
@@ -552,6 +576,33 @@ Partial Friend Class TeeWyeForm
             On Error Resume Next
         End If
         LoadDataFromCustomObj(CustomIndex)
+    End Sub
+
+    ''' <summary>
+    ''' Applies the custom junction CustomIndex to FormJctObj (keeping the dialog's sizing
+    ''' choices) and shows it on the form. OriginalCustomData keeps the custom type's data.
+    ''' </summary>
+    Private Sub LoadDataFromCustomObj(ByRef CustomIndex As Integer)
+        Dim I As Integer
+        Dim ErrMsg As String = ""
+
+        If EXE_Mode Then On Error Resume Next
+
+        LoadFlag = True
+
+        CustomJctObj(CustomIndex).SetUpCustomData(I, ErrMsg)
+        FormJctObj.SetInternalToCustomJct(CustomJctObj(CustomIndex))
+        OriginalCustomData = FormJctObj.JTeeWye.BuildJctTypeData(True)
+        FormJctObj.CustomName = CustomJctObj(CustomIndex).CustomName
+        TransferOptimizationData()
+        CustomJctObj(CustomIndex).UnloadCustomData()
+
+        Load_TeeWyeData()
+
+        LoadFlag = False
+
+        If HighlightOn = -1 Then ToggleHighlightTwice()
+
     End Sub
 
     Private Sub BTN_Right_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Right.Click

@@ -291,19 +291,19 @@ Partial Friend Class TransferPipeLayout_Form
                                 If EPA_units = EPA_UnitType.Imperial Then .ElevationUnits = "feet" Else .ElevationUnits = "meters"
 
                                 Select Case Junctiontype
-                                    Case JunctionTypeEnum.CONTROL_VALVE
+                                    Case JunctionTypeEnum.VALVE
                                         .JValve.LossType = 0
                                         .JValve.LossValueUser = pObj.EPAJct.valve.ValveSetting
-                                    Case JunctionTypeEnum.CONTROL_VALVE_NEW
+                                    Case JunctionTypeEnum.CONTROL_VALVE
                                         .JControlValve.ControlValue = pObj.EPAJct.valve.ValveSetting
-                                        ' Any object type other than FCV or PSV leaves the valve
-                                        ' type as NONE.
+                                        ' ValveType 2 is flow control (FCV), 1 pressure sustaining
+                                        ' (PSV); any other object type gives 0, pressure reducing (PRV).
                                         If pObj.PCFObjectType = PCFObjectTypeEnum.ControlValveFCV Then
-                                            .JControlValve.ValveType = CART_NEW.Enums.ControlValveType.Flow
+                                            .JControlValve.ValveType = 2
                                         ElseIf pObj.PCFObjectType = PCFObjectTypeEnum.ControlValvePSV Then
-                                            .JControlValve.ValveType = CART_NEW.Enums.ControlValveType.Pressure
+                                            .JControlValve.ValveType = 1
                                         Else
-                                            .JControlValve.ValveType = CART_NEW.Enums.ControlValveType.NONE
+                                            .JControlValve.ValveType = 0
                                         End If
                                     Case JunctionTypeEnum.CHECK_VALVE
                                         .JCheckValve.LossValueUser = pObj.EPAJct.valve.ValveSetting

@@ -147,3 +147,45 @@ Friend Enum TransJuncSelVarIDEnum
     Enthalpy = 94
     INTInput = 95
 End Enum
+
+''' <summary>
+''' Parameter IDs of a junction's transient output that the transient graph series tell apart:
+''' the pressure-like ones get the ambient-pressure (gauge) conversion, the velocity and content
+''' ones are drawn as read. Numbered on from TransJuncSelVarIDEnum so that no selected-variable ID
+''' is taken for one of them.
+''' </summary>
+Friend Enum TransientOutputJunctionParameterIds
+    pBubbleParam = 96
+    pXAvgParam = 97
+    pPressureParam = 98
+    fluidViscosityParam = 99
+    massFractionEnthalpyParam = 100
+    massFractionSoluteParam = 101
+    ArtificialViscosityParam = 102
+    InterfaceEnergyExchangeParam = 103
+    InterfaceMassExchangerParam = 104
+    NetHeatLoadParam = 105
+    bubbleVelParam = 106
+    liquidContentParam = 107
+    liquidVelParam = 108
+    vaporVelParam = 109
+    ReportedVelParam = 110
+    MicroVelParam = 111
+End Enum
+
+''' <summary>
+''' Parameter IDs of a pipe's transient output that get the ambient-pressure (gauge) conversion,
+''' numbered on from TransPipeSelVarIDEnum so that no selected-variable ID is taken for one of them.
+''' </summary>
+Friend Enum TransientOutputPipeParameterIds
+    pInParam = 46
+    pOutParam = 47
+End Enum
+
+''' <summary>
+''' Integer (flag) parameter IDs of a pipe's transient output, numbered on from
+''' TransientOutputPipeParameterIds so that one ParameterID names one of them only.
+''' </summary>
+Friend Enum TransientOutputPipeIntegerParameterIds
+    laminarFlowParam = 48
+End Enum

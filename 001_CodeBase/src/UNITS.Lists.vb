@@ -49,4 +49,41 @@ Partial Module UNITS
         Return Units
     End Function
 
+    ' Adds the user's own units the INI file lists (as WriteCustomUnits writes them:
+    ' NumberCustomUnits, then CustomUnitN = family, name, description, unit system,
+    ' ConvertMultiply, ConvertAdd) to their families. A file without them is no error.
+    Public Sub ReadCustomUnits(ByRef ErrLocation As String)
+        Dim LineNum As Integer
+        Dim DataLine As String = ""
+        Dim NotFound As String = ""
+        Dim NumCustom, i, IPos, ErrFlag As Integer
+        Dim Family, UnitSystem As Integer
+        Dim UnitName As String = ""
+        Dim Description As String = ""
+        Dim Multiply, Offset As Double
+
+        GetInputLine("NumberCustomUnits", LineNum, DataLine, NotFound)
+        If LineNum = 0 Then Exit Sub
+        NumCustom = CInteger(DataLine)
+        For i = 1 To NumCustom
+            LineNum = 0
+            GetInputLine("CustomUnit" & ToSTR(i), LineNum, DataLine, ErrLocation)
+            If LineNum = 0 Then Exit Sub
+            IPos = 1
+            GetIntegerData(DataLine, IPos, sepTypeEnum.SepTypeComma, Family, ErrFlag)
+            GetStringData(DataLine, IPos, sepTypeEnum.SepTypeComma, UnitName, ErrFlag)
+            GetStringData(DataLine, IPos, sepTypeEnum.SepTypeComma, Description, ErrFlag)
+            GetIntegerData(DataLine, IPos, sepTypeEnum.SepTypeComma, UnitSystem, ErrFlag)
+            GetDoubleData(DataLine, IPos, sepTypeEnum.SepTypeComma, Multiply, ErrFlag)
+            GetDoubleData(DataLine, IPos, sepTypeEnum.SepTypeComma, Offset, ErrFlag)
+            If Family >= 0 And Family <= UBound(UnitFamily) And Len(UnitName) > 0 Then
+                With UnitFamily(Family)
+                    .AddUnitType(UnitName, UnitSystem, 1, AddFluidComma(Description), eSource.vbRENVEVIASourceCustom)
+                    .UnitType(.NumUnits).ConvertMultiply = Multiply
+                    .UnitType(.NumUnits).ConvertAdd = Offset
+                End With
+            End If
+        Next i
+    End Sub
+
 End Module

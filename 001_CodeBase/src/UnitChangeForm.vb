@@ -1280,6 +1280,12 @@ End Sub
 		
 	End Sub
 	
+	' Loads the fluid concentrations of object ObjNumber (of ObjType) before standard or normal
+	' flow units are converted, since their density depends on the mixture. This version's solver
+	' keeps one composition for the whole model and stores no concentrations per object, so the
+	' project fluid already holds the composition the conversion needs.
+	Private Sub AFTSetConcentrations(ByVal NumPureFluids As Integer, ByRef ObjNumber As Integer, ByVal ObjType As COMPDATA.objtypesEnum, ByVal ConcentrationBalance As Boolean)
+	End Sub
 End Class
 
 ' Unit families (GlobalMod's *_UNITS numbers) by the kind of value they hold, as the output

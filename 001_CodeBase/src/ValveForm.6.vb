@@ -115,7 +115,7 @@ Partial Friend Class ValveForm
 
                                 ' A Y value at or below GetSpecialOutputFlags is shown as a blank
                                 ' cell rather than as the number.
-                                If .YValue(X, 1) > GetSpecialOutputFlags Then
+                                If .YValue(X, 1) > GetSpecialOutputFlags(0, True) Then
                                     GRD_PctOpen.set_TextMatrix(X, 2, ToSTR(.YValue(X, 1)))
 
                                 Else
@@ -144,7 +144,7 @@ Partial Friend Class ValveForm
 
                                 GRD_TransientData_FirstTransient.set_TextMatrix(X, 1, ToSTR(.XValue(X)))
 
-                                If .YValue(X, 1) > GetSpecialOutputFlags Then
+                                If .YValue(X, 1) > GetSpecialOutputFlags(0, True) Then
                                     GRD_TransientData_FirstTransient.set_TextMatrix(X, 2, ToSTR(.YValue(X, 1)))
 
                                 Else
@@ -170,7 +170,7 @@ Partial Friend Class ValveForm
 
                                 GRD_TransientData_SecondTransient.set_TextMatrix(X, 1, ToSTR(.XValue(X)))
 
-                                If .YValue(X, 1) > GetSpecialOutputFlags Then
+                                If .YValue(X, 1) > GetSpecialOutputFlags(0, True) Then
                                     GRD_TransientData_SecondTransient.set_TextMatrix(X, 2, ToSTR(.YValue(X, 1)))
 
                                 Else
@@ -218,7 +218,7 @@ Partial Friend Class ValveForm
 
                             GRD_PctOpen.set_TextMatrix(X, 1, ToSTR(.XValue(X)))
 
-                            If .YValue(X, 1) > GetSpecialOutputFlags Then
+                            If .YValue(X, 1) > GetSpecialOutputFlags(0, True) Then
                                 GRD_PctOpen.set_TextMatrix(X, 2, ToSTR(.YValue(X, 1)))
 
                             Else

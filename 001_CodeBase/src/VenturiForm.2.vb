@@ -176,7 +176,7 @@ Partial Friend Class VenturiForm
         With CustomJctObj(CustomIndex)
             ' SetUpCustomData must run before the custom object is copied or its raw data read.
             ' UnloadCustomData is called only after both are done.
-            .SetUpCustomData()
+            .SetUpCustomData(0)
 
             FormJctObj.SetInternalToCustomJct(CustomJctObj(CustomIndex))
             FormJctObj.CustomName = CustomJctObj(CustomIndex).CustomName

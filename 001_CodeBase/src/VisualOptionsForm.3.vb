@@ -576,13 +576,27 @@ Partial Friend Class VisualOptionsForm
             ' SaveVisualPref.
             FileOpen(FileNum, FORMMDI.CMDialogSave.FileName, OpenMode.Output)
             PrintLine(FileNum, AFTAppNameVer & " Visual Preferences")
-            PrintLine(FileNum, DatabaseObj(ObjectList.Component).GetDBSectionHeader(CDatabaseObject.dbFieldTypes.dbFieldVisualPref, False))
+            PrintLine(FileNum, DatabaseObj(1).GetDBSectionHeader(CDatabaseObject.dbFieldTypes.dbFieldVisualPref, False))
             Call SaveVisualPref(FileNum)
             FileClose(FileNum)
             GRAPHICS.VisualOutput.CopyMeFrom(SaveVisOpt)
             Cursor.Current = Cursors.Default
 
         End If
+	End Sub
+
+	' The largest and smallest values of Array(1 To MaxIndex), the 1-based output arrays (signed, as
+	' Find_MaxMin_AbsoluteValues_In_Array finds the magnitudes). With no element both are 0.
+	Private Sub Find_MaxMin_Values_In_Array(ByVal Array() As Double, ByVal MaxIndex As Integer, ByRef MaxValue As Double, ByRef MinValue As Double)
+		Dim i As Integer
+		MaxValue = 0
+		MinValue = 0
+		If Array Is Nothing Then Exit Sub
+		If MaxIndex > UBound(Array) Then MaxIndex = UBound(Array)
+		For i = 1 To MaxIndex
+			If i = 1 OrElse Array(i) > MaxValue Then MaxValue = Array(i)
+			If i = 1 OrElse Array(i) < MinValue Then MinValue = Array(i)
+		Next i
 	End Sub
 
 End Class

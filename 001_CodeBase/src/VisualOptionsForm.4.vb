@@ -581,7 +581,7 @@ Partial Friend Class VisualOptionsForm
             For Temp = 1 To OutputData.NumPipeParamsUsed
                 TempNumState = OutputData.DisplayOrderPipe(Temp).ParamID
                 Select Case TempNumState
-                    Case ParamConstants_Pipe.Pipe_OwnThermalInsulationMaterial, ParamConstants_Pipe.Pipe_TotalThermalInsulationMaterial
+                    Case -1 ' own/total thermal insulation material: this program's pipe output has no such parameter, so this never matches
                         'Removed Pipe.TMatrName
                     Case Else
 
@@ -606,7 +606,7 @@ Partial Friend Class VisualOptionsForm
                 With PipeOutputParams(Temp)
                     If .DisplayStatus >= 0 Then
                         Select Case Temp
-                            Case ParamConstants_Pipe.Pipe_OwnThermalInsulationMaterial, ParamConstants_Pipe.Pipe_TotalThermalInsulationMaterial
+                            Case -1 ' own/total thermal insulation material: this program's pipe output has no such parameter, so this never matches
                             Case Else
                                 LST_PipeResults.AFTListAdd(.OutputCtrlName, Temp)
                         End Select
@@ -639,7 +639,7 @@ Partial Friend Class VisualOptionsForm
             For Temp = 1 To OutputData.NumJctParamsUsed
                 TempNumState = OutputData.DisplayOrderJct(Temp).ParamID
                 Select Case TempNumState
-                    Case ParamConstants_Jct.Jct_OwnInsulationMaterial, ParamConstants_Jct.Jct_TotalInsulationMaterial, ParamConstants_Jct.Jct_Result
+                    Case -1 ' own/total insulation material and result: this program's junction output has no such parameter, so this never matches
                     Case Else
 
                         If JctOutputParams(TempNumState).UsesUnits = True Then
@@ -660,7 +660,7 @@ Partial Friend Class VisualOptionsForm
                 With JctOutputParams(Temp)
                     If .DisplayStatus >= 0 Then
                         Select Case Temp
-                            Case ParamConstants_Jct.Jct_OwnInsulationMaterial, ParamConstants_Jct.Jct_TotalInsulationMaterial, ParamConstants_Jct.Jct_Result
+                            Case -1 ' own/total insulation material and result: this program's junction output has no such parameter, so this never matches
                             Case Else
                                 LST_JctResults.AFTListAdd(.OutputCtrlName, Temp)
                         End Select
@@ -765,15 +765,18 @@ Partial Friend Class VisualOptionsForm
                         JctOnOff = 0
                     End If
                 End If
-                If JctObj(JctNum).ShowOnWorkspace = WorkspaceDisplayEnum.showBoth Then
+                ' As for pipes (LoadPipeSettings): ShowOnWorkspace 5 sets the object bit 5, and
+                ' ShowNameNum 1, 2 and 3 (number, name, both; see OptionsWkspLabels) set the number
+                ' bit 1, the name bit 2 or both.
+                If JctObj(JctNum).ShowOnWorkspace = 5 Then
                     PutBit(1, 5, JctOnOff)
                 End If
 
-                If JctObj(JctNum).ShowNameNum = showAllNames Then
+                If JctObj(JctNum).ShowNameNum = 1 Then
                     PutBit(1, 1, JctOnOff)
-                ElseIf JctObj(JctNum).ShowNameNum = showAllNumbers Then
+                ElseIf JctObj(JctNum).ShowNameNum = 2 Then
                     PutBit(1, 2, JctOnOff)
-                ElseIf JctObj(JctNum).ShowNameNum = showAllBoth Then
+                ElseIf JctObj(JctNum).ShowNameNum = 3 Then
                     PutBit(1, 1, JctOnOff)
                     PutBit(1, 2, JctOnOff)
                 End If

@@ -375,7 +375,7 @@ Partial Module WORKMOD
                 tJunct = JctObj(JctNum)
                 ' A pump keeps a raw data file name for each configuration, while other junctions
                 ' keep a single name on the junction.
-                If tJunct.JctType = ANODETYPE.CPUMP Then
+                If tJunct.JctType = JunctionTypeEnum.PUMP Then
                     'Need to look for a raw data file name in the configs
                     tPump = tJunct.JPump
                     ' One configuration with a file name is enough, so the search stops at the
@@ -460,7 +460,7 @@ Partial Module WORKMOD
             For JctNum = OrigMaxJct + 1 To MaxJctIndex
 
                 tJunct = JctObj(JctNum)
-                If tJunct.JctType = ANODETYPE.CPUMP Then
+                If tJunct.JctType = JunctionTypeEnum.PUMP Then
                     'Need to look for a raw data file name in the configs
                     tPump = tJunct.JPump
                     For K = 1 To tPump.NumConfigs

@@ -394,7 +394,7 @@ Partial Module WORKMOD
         If ModelSavedFlag = False And ViewerVersion = True Then
             Cursor.Current = System.Windows.Forms.Cursors.Default
             ShowFreeSpaceWarningMsg = "The model file has been changed but it cannot be saved using the Viewer."
-            RetVal = COMMON.ShowMessage(ShowFreeSpaceWarningMsg, System.Windows.Forms.MessageBoxIcon.Warning, System.Windows.Forms.MessageBoxButtons.OK)
+            RetVal = COMMON.ShowMessage(ShowFreeSpaceWarningMsg, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Warning)
         ElseIf ModelSavedFlag = False Then 'If the model hasn't been saved then ask the user if they want to do so and if no then
             If COMPDATA.OutputData.IsThereOutput Then
                 Response = "Save changes to '" + GlobalMod.ProjectName + "'?" + vbCrLf + vbCrLf + "If the model is not saved the output will be erased."

@@ -356,20 +356,20 @@ Partial Module WORKMOD
 117:                Select Case jct.JctType
                         ' The condition set depends on junction type. Any type not listed gets
                         ' PressureSetting.
-                        Case JunctionType.PumpNode
+                        Case JunctionTypeEnum.PUMP
 118:                        jct.SpecialCondition = COMPDATA.SpecCondEnum.PumpOn
-                        Case JunctionType.ValveNode
+                        Case JunctionTypeEnum.VALVE
 122:                        jct.SpecialCondition = COMPDATA.SpecCondEnum.ValveOpen
-                        Case JunctionType.OX
+                        Case JunctionTypeEnum.NO_TYPE
 126:                        jct.SpecialCondition = COMPDATA.SpecCondEnum.FlowPosition
-                        Case JunctionType.EI2
-120:                    Case JunctionType.Check
+                        Case JunctionTypeEnum.NO_TYPE
+120:                    Case JunctionTypeEnum.CHECK_VALVE
                             jct.SpecialCondition = COMPDATA.SpecCondEnum.CheckClosed
-124:                    Case JunctionType.HTANK
+124:                    Case JunctionTypeEnum.NO_TYPE
                             jct.SpecialCondition = COMPDATA.SpecCondEnum.ScadaValveFlow
-                        Case JunctionType.PSIV, JunctionType.ARV, JunctionType.RCV, JunctionType.TCV, JunctionType.HCV
+                        Case JunctionTypeEnum.NO_TYPE
 132:                        jct.SpecialCondition = COMPDATA.SpecCondEnum.PressureSetting
-136:                    Case JunctionType.BLANK
+136:                    Case JunctionTypeEnum.NO_TYPE
 138:                        'Do Nothing
                         ' BLANK junctions keep their current value in both directions.
                         Case Else
@@ -404,7 +404,7 @@ Partial Module WORKMOD
 174:            jct = JctObj(jctIndex)
 
 
-176:            If jct.JctType = JunctionType.BLANK Then
+176:            If jct.JctType = JunctionTypeEnum.NO_TYPE Then
 178:                'do nothing
                 ElseIf jct.SpecialCondition <> -1 Then
 180:                jct.SpecialCondition = COMPDATA.SpecCondEnum.None '0

@@ -8,6 +8,44 @@ Imports Northwoods.Go
 
 Partial Module WORKMOD
 
+	' A relief valve's ValveType: 2 is a relief valve at an exit (CJctReliefValve: 1 internal,
+	' 2 at exit, 3 inline exit).
+	Private Enum reliefvalveEnum
+		reliefvalveExit = 2
+	End Enum
+
+	' A separator's SeparatorType: 1 is the internal separator that combines its two pipes
+	' directly (CJctSeparator: 0 external, 1 internal).
+	Private Enum SeparatorCombinePipesCode
+		separatorcombineDirectly = 1
+	End Enum
+
+	' A valve's ExitType: 1 is an exit valve discharging to a given pressure (CJctValve).
+	Private Enum ValveTypeCodes
+		valvetypeExit = 1
+	End Enum
+
+	' The object types of the scenario tag lists (CScenario.RemoveScenarioJctPipe: 1 junctions,
+	' 2 pipes).
+	Private Enum datatypesEnum
+		jctdataJuncts = 1
+	End Enum
+
+	' Places Frm beside Obj on View: just right of the object, level with its top, kept on the
+	' screen that shows the view.
+	Friend Sub AlignForm(ByVal Frm As Object, ByVal Obj As GoObject, ByVal View As GoView)
+		Dim LocalForm As Form = CType(Frm, Form)
+		Dim ObjRect As Rectangle = View.ConvertDocToView(Obj.Bounds)
+		Dim ScreenPoint As Point = View.PointToScreen(New Point(ObjRect.Right + 10, ObjRect.Top))
+		Dim Area As Rectangle = Screen.FromControl(View).WorkingArea
+		If ScreenPoint.X + LocalForm.Width > Area.Right Then ScreenPoint.X = Area.Right - LocalForm.Width
+		If ScreenPoint.Y + LocalForm.Height > Area.Bottom Then ScreenPoint.Y = Area.Bottom - LocalForm.Height
+		If ScreenPoint.X < Area.Left Then ScreenPoint.X = Area.Left
+		If ScreenPoint.Y < Area.Top Then ScreenPoint.Y = Area.Top
+		LocalForm.StartPosition = FormStartPosition.Manual
+		LocalForm.Location = ScreenPoint
+	End Sub
+
 	' The junction type codes ShowJctSpecForm picks the specification form by; each is the
 	' junction's JctType (GlobalMod.JunctionTypeEnum).
 	Friend Enum JunctionCodesEnum

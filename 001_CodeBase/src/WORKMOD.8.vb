@@ -740,7 +740,7 @@ Partial Module WORKMOD
         Dim data = FillPopupJctData(jct, PopUpConstants.popupSelectData, False)
         If ShowOutput Then
             Dim extData = FillJctPropertyDefPopup(jct, False)
-            For Each arr In extData
+            For Each arr As String() In extData
                 data.Add(arr)
             Next
         End If

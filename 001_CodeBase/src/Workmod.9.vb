@@ -246,7 +246,7 @@ Partial Module WORKMOD
         Dim i As Integer, idx As Integer
         Dim mCnt As Integer, sJ As Integer, sp As Integer, fj As Integer, fp As Integer, oGO As String
         Dim lVal As Boolean, Lval2 As Boolean, Lval3 As Boolean
-        Dim CmdGO As COMMAND_GO
+        Dim CmdGO As Object   ' the go-command object of another version; this program has none and the variable is unused
 
         ' This is set before the error handler, so it is raised even if the rest fails.
         RefreshQuickFind = True
@@ -272,48 +272,49 @@ Partial Module WORKMOD
                 ' below sets it again.
                 .JctClosedBy = ""                                        'Set model status back if it was closed by another junction.
                 If .JctType = JunctionTypeEnum.ABANDONED_PIPE_CODE Then
-                    .ModelStatus = OutOfService                         'Abandoned Pipes
+                    .ModelStatus = 1                                    'Abandoned Pipes: closed
                     .JctClosedBy = "J" & CommonStrings.ToSTR(i)
-                    sJ = IncomingTrue
+                    sJ = 1
                 ElseIf .SpecialCondition = 0 Then
                     If .JctType = JunctionTypeEnum.CONTROL_VALVE_CODE Then
-                        ' An open control valve goes out of service. A closed one keeps its
-                        ' ModelStatus here and only records itself as the closer.
-                        If .JControlValve.ValveState <> Closed Then     'Control Valve
-                            .ModelStatus = OutOfService
+                        ' An open control valve is in service (model status 0). A closed one keeps
+                        ' its ModelStatus here and only records itself as the closer. Valve state 1
+                        ' is closed for control, check and relief valves.
+                        If .JControlValve.ValveState <> 1 Then     'Control Valve
+                            .ModelStatus = 0
                         Else                                            'Control valve is closed
                             .JctClosedBy = "J" & CommonStrings.ToSTR(i)
                             sJ = -1                                 'flag to set model to NO PRESSURE junction later
                         End If
                     ElseIf .JctType = JunctionTypeEnum.CHECK_VALVE_CODE Then
-                        If .JCheckValve.ValveState <> CheckClosed Then
-                            .ModelStatus = OutOfService                 '10 = Check Valve
+                        If .JCheckValve.ValveState <> 1 Then
+                            .ModelStatus = 0                            '10 = Check Valve: in service
                         Else
                             .JctClosedBy = "J" & CommonStrings.ToSTR(i)
-                            sJ = IncomingTrue
+                            sJ = 1
                         End If
                     ElseIf .JctType = JunctionTypeEnum.RELIEF_VALVE_CODE Then
-                        ' Lval3 is True only when the relief valve is ReliefClosed, and only then
+                        ' Lval3 is True only when the relief valve is closed (state 1), and only then
                         ' is ModelStatus changed.
-                        If .JReliefValve.ValveState <> ReliefClosed Then Lval3 = False Else Lval3 = True
+                        If .JReliefValve.ValveState <> 1 Then Lval3 = False Else Lval3 = True
                         If Lval3 = True Then                            '21 = Relief Valve
-                            .ModelStatus = OutOfService
-                            sJ = IncomingTrue
+                            .ModelStatus = 0 'OK
+                            sJ = 1
                         Else
-                            sJ = IncomingTrue
+                            sJ = 1
                         End If
                     Else
-                        .ModelStatus = OutOfService                     'Put junction out of service
+                        .ModelStatus = 0                        'Put junction in service
                     End If
                 ElseIf .SpecialCondition = 1 Then
-                    .ModelStatus = NoPressureJnct                         'Put junction as a No Pressure Junction
+                    .ModelStatus = 1                                    'Closed by its own special condition
                     .JctClosedBy = "J" & CommonStrings.ToSTR(i)
-                    sJ = IncomingTrue
+                    sJ = 1
                 ' A SpecialCondition other than 0, 1 or 2 only clears JctClosedBy.
                 ElseIf .SpecialCondition = 2 Then
-                    .ModelStatus = TankJct                              'Put junction as a Tank
+                    .ModelStatus = 0                                    'Stays in service (this program has no tank status)
                     .JctClosedBy = ""
-                    sJ = IncomingTrue
+                    sJ = 1
                 End If
             End With
         Next sp

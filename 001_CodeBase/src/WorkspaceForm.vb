@@ -209,7 +209,7 @@ Partial Class WorkspaceForm
     Private crDrag As System.Windows.Forms.Cursor
     Private bmpDrag As System.Drawing.Bitmap
     Private icoDrag As System.Drawing.Icon
-    Private GoCurrentPipe As AFTDiagramPipe
+    Friend GoCurrentPipe As AFTDiagramPipe
     Friend GoCurrentAnnotation As AFTDiagramAnnotation
     Private GoCurrentJunction As RENVEVIADiagramJunction
     Dim StartPoint As PointF

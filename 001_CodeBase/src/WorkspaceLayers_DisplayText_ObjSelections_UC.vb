@@ -231,7 +231,7 @@ Public Class WorkspaceLayers_DisplayText_ObjSelections_UC
     End Sub
 
     Private Sub tb_PipesSpecial_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles tb_PipesSpecial.Click
-        Dim selector As New SelectSpecial_Form(False)
+        Dim selector As New SelectSpecialForm()
         selector.AllowOnlyObjType = 2
         If CHK_MatchConnectedObjects.Checked Then selector.LayerID = CurrentLayerRow.LayerID
         Dim nodeDict As New Dictionary(Of Integer, TreeListNode)
@@ -325,7 +325,7 @@ Public Class WorkspaceLayers_DisplayText_ObjSelections_UC
     End Sub
 
     Private Sub tb_JunctionsSpecial_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles tb_JunctionsSpecial.Click
-        Dim selector As New SelectSpecial_Form(False)
+        Dim selector As New SelectSpecialForm()
         selector.AllowOnlyObjType = 1
         If CHK_MatchConnectedObjects.Checked Then selector.LayerID = CurrentLayerRow.LayerID
         Dim nodeDict As New Dictionary(Of Integer, TreeListNode)

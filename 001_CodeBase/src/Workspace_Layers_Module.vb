@@ -41,6 +41,13 @@ Module Workspace_Layers_Module
     Friend LayerCopiedTagMapPipes As New Dictionary(Of Integer, Integer)
     Friend LayerCopiedTagMapAnnots As New Dictionary(Of Integer, Integer)
 
+    ''' <summary>
+    ''' The application and version that wrote the model file last opened (as the file reader finds
+    ''' them in its version line), for the import of an older model's display settings into layers.
+    ''' </summary>
+    Friend OriginalFileAppNum As appNumbers
+    Friend OriginalFileVersion As Single
+
     Public UseOldModelPipeColors As Boolean = False
     Public UseOldModelJctColors As Boolean = False
 
@@ -1073,6 +1080,103 @@ Module Workspace_Layers_Module
     End Function
 
     ''' <summary>
+    ''' The output parameter array of an output group (the module's own array, not a copy).
+    ''' Groups with no array here (the design requirement groups and the pipe and junction common
+    ''' groups, which this program's COMPDATA does not hold) give Nothing.
+    ''' </summary>
+    Friend Function GetOutputParamGroupFromGroupNumber(ByVal OutputParamGroup As OutputParamGroupEnum) As COutputParam()
+        Select Case OutputParamGroup
+            Case OutputParamGroupEnum.paramGroupPipe
+                Return PipeOutputParams
+            Case OutputParamGroupEnum.paramGroupPipeTransient
+                Return PipeTransOutputParams
+            Case OutputParamGroupEnum.paramGroupPipeHT
+                Return PipeHTOutputParams
+            Case OutputParamGroupEnum.paramGroupPipeSizing
+                Return PipeOptOutputParams
+            Case OutputParamGroupEnum.paramGroupSlurry
+                Return SlurryOutputParams
+            Case OutputParamGroupEnum.paramGroupSlurryTransient
+                Return SlurryTransOutputParams
+            Case OutputParamGroupEnum.paramGroupForces
+                Return ForceSumOutputParams
+            Case OutputParamGroupEnum.paramGroupJct
+                Return JctOutputParams
+            Case OutputParamGroupEnum.paramGroupJctTransient
+                Return JctTransOutputParams
+            Case OutputParamGroupEnum.paramGroupPmpSmry
+                Return PumpSumOutputParams
+            Case OutputParamGroupEnum.paramGroupPmpTransient
+                Return PumpTransSumOutputParams
+            Case OutputParamGroupEnum.paramGroupValveSmry
+                Return ValveSumOutputParams
+            Case OutputParamGroupEnum.paramGroupValveTransient
+                Return ValveTransSumOutputParams
+            Case OutputParamGroupEnum.paramGroupHexSmry
+                Return HexSumOutputParams
+            Case OutputParamGroupEnum.paramGroupHexTransient
+                Return HexTransSumOutputParams
+            Case OutputParamGroupEnum.paramGroupTankSmry
+                Return TankSumOutputParams
+            Case OutputParamGroupEnum.paramGroupTankTransient
+                Return TankTransSumOutputParams
+            Case Else
+                Return Nothing
+        End Select
+    End Function
+
+    ''' <summary>
+    ''' The name of an output group as the legends title it. Pump and tank groups read
+    ''' Compressor/Fan and Tank in Arrow and Fathom, Pump and Reservoir otherwise. An unknown group
+    ''' gives "".
+    ''' </summary>
+    Friend Function GetOutputGroupNameFromGroupNumber(ByVal OutputParamGroup As OutputParamGroupEnum) As String
+        Dim ArrowOrFathom As Boolean = (GetAppNumber("") = appNumbers.appNumberArrow Or GetAppNumber("") = appNumbers.appNumberFathom)
+        Select Case OutputParamGroup
+            Case OutputParamGroupEnum.paramGroupPipe
+                Return "Pipe"
+            Case OutputParamGroupEnum.paramGroupPipeTransient
+                Return "Pipe Transient"
+            Case OutputParamGroupEnum.paramGroupPipeHT
+                Return "Pipe Heat Transfer"
+            Case OutputParamGroupEnum.paramGroupPipeSizing
+                Return "Pipe Sizing"
+            Case OutputParamGroupEnum.paramGroupSlurry
+                Return "Pipe Slurry"
+            Case OutputParamGroupEnum.paramGroupSlurryTransient
+                Return "Pipe Slurry Transient"
+            Case OutputParamGroupEnum.paramGroupForces
+                Return "Pipe Forces"
+            Case OutputParamGroupEnum.paramGroupJct
+                Return "Junction"
+            Case OutputParamGroupEnum.paramGroupJctTransient
+                Return "Junction Transient"
+            Case OutputParamGroupEnum.paramGroupPmpSmry
+                Return If(ArrowOrFathom, "Compressor/Fan", "Pump")
+            Case OutputParamGroupEnum.paramGroupPmpTransient
+                Return If(ArrowOrFathom, "Compressor/Fan Transient", "Pump Transient")
+            Case OutputParamGroupEnum.paramGroupValveSmry
+                Return "Valve"
+            Case OutputParamGroupEnum.paramGroupValveTransient
+                Return "Valve Transient"
+            Case OutputParamGroupEnum.paramGroupHexSmry
+                Return "Heat Exchanger"
+            Case OutputParamGroupEnum.paramGroupHexTransient
+                Return "Heat Exchanger Transient"
+            Case OutputParamGroupEnum.paramGroupTankSmry
+                Return If(ArrowOrFathom, "Tank", "Reservoir")
+            Case OutputParamGroupEnum.paramGroupTankTransient
+                Return If(ArrowOrFathom, "Tank Transient", "Reservoir Transient")
+            Case OutputParamGroupEnum.paramGroupPipeSpecial
+                Return "Pipe Common"
+            Case OutputParamGroupEnum.paramGroupJctSpecial
+                Return "Junction Common"
+            Case Else
+                Return ""
+        End Select
+    End Function
+
+    ''' <summary>
     ''' Returns GroupInvalid when the group has no parameter array. Otherwise the first parameter
     ''' with this ID decides: it is valid only with a non-negative DisplayStatus and a control name
     ''' that is neither empty nor "UNDEFINED" in any letter case.
@@ -1492,6 +1596,85 @@ Module Workspace_Layers_Module
         Return False
     End Function
 
+    ''' <summary>
+    ''' Fills the DisplayTexts of every object a layer labels: one line per selected parameter, in
+    ''' the order of the layer's parameter list, as the parameter's workspace text, its value and
+    ''' units (for example "V=12.5 feet/sec"). Values come from the pipe and junction result and
+    ''' input tables; with TimeStep other than -1, from that time step. Parameters of the other
+    ''' groups, and result parameters while there is no output, give no line.
+    ''' </summary>
+    Friend Sub GenerateAllSelectedDisplayTextValues(Optional ByVal TimeStep As Integer = -1)
+        If EXE_Mode Then On Error Resume Next
+
+        For Each Spec As LayerDisplayTextSpecification In DisplayTextSpecByLayer.Values
+            For Each Entry As ObjectDisplayText In Spec.AppliedPipeTags.Values
+                Entry.DisplayTexts.Clear()
+            Next
+            For Each Entry As ObjectDisplayText In Spec.AppliedJctTags.Values
+                Entry.DisplayTexts.Clear()
+            Next
+
+            For Each Param As ParameterCombination In Spec.PipeParameterCombinations
+                Dim Values() As Double = GetDisplayTextValues(Param, True, TimeStep)
+                If Values Is Nothing Then Continue For
+                For Each Entry As ObjectDisplayText In Spec.AppliedPipeTags.Values
+                    Dim PipeIndex As Integer = PipeIndexFromTag(Entry.ObjTag)
+                    If PipeIndex > 0 And PipeIndex <= UBound(Values) Then
+                        Entry.DisplayTexts.Add(GetDisplayTextLine(Param, Values(PipeIndex)))
+                    End If
+                Next
+            Next
+
+            For Each Param As ParameterCombination In Spec.JunctionParameterCombinations
+                Dim Values() As Double = GetDisplayTextValues(Param, False, TimeStep)
+                If Values Is Nothing Then Continue For
+                For Each Entry As ObjectDisplayText In Spec.AppliedJctTags.Values
+                    Dim JctIndex As Integer = JctIndexFromTag(Entry.ObjTag)
+                    If JctIndex > 0 And JctIndex <= UBound(Values) Then
+                        Entry.DisplayTexts.Add(GetDisplayTextLine(Param, Values(JctIndex)))
+                    End If
+                Next
+            Next
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' The values of one label parameter for every pipe (IsPipe) or junction, in Param.Units, or
+    ''' Nothing when the parameter gives no label line (see GenerateAllSelectedDisplayTextValues).
+    ''' </summary>
+    Private Function GetDisplayTextValues(ByVal Param As ParameterCombination, ByVal IsPipe As Boolean, ByVal TimeStep As Integer) As Double()
+        Dim GroupParams As COutputParam() = GetOutputParamGroupFromGroupNumber(Param.Group)
+        If GroupParams Is Nothing Then Return Nothing
+        If Math.Abs(Param.ID) < 1 Or Math.Abs(Param.ID) > UBound(GroupParams) Then Return Nothing
+        If GroupParams(Math.Abs(Param.ID)) Is Nothing Then Return Nothing
+        If OutputData.IsThereOutput = 0 And Not GroupParams(Math.Abs(Param.ID)).InputType Then Return Nothing
+
+        Dim Values() As Double = Nothing
+        Dim Units As String = Param.Units
+        Dim ParamID As Integer = Param.ID
+        If IsPipe And Param.Group = OutputParamGroupEnum.paramGroupPipe Then
+            ReDim Values(MaxPipeIndex)
+            GetPipeOutputVars(Values, ParamID, Units, -1, False, True, TimeStep)
+        ElseIf Not IsPipe And Param.Group = OutputParamGroupEnum.paramGroupJct Then
+            ReDim Values(MaxJctIndex)
+            GetJctOutputVars(Values, ParamID, Units, -1, True, TimeStep)
+        End If
+        Return Values
+    End Function
+
+    ''' <summary>
+    ''' One label line: the parameter's workspace text, the value, and the units when it has any.
+    ''' </summary>
+    Private Function GetDisplayTextLine(ByVal Param As ParameterCombination, ByVal Value As Double) As String
+        With GetOutputParamGroupFromGroupNumber(Param.Group)(Math.Abs(Param.ID))
+            If .UsesUnits And UnitsExist(Param.Units) Then
+                Return .VRText & ToSTR(CSng(Value)) & " " & Param.Units
+            Else
+                Return .VRText & ToSTR(CSng(Value))
+            End If
+        End With
+    End Function
+
     Public Sub LayerApplySelectedTextParameters(Optional ByVal ObjType As objtypesEnum = objtypesEnum.objtypeBoth, _
                                                 Optional ByVal TimeStep As Integer = -1)
 
@@ -1713,7 +1896,7 @@ Module Workspace_Layers_Module
                     If Not .UsesUnits Then
                     Else
                         LegendLines.Add(.OutputCtrlName & " " & AddParen(ParamVRText, False) & " = " _
-                                       & GetCustomDisplayUnit(SelectedParam.Units))
+                                       & GetCustomDisplayUnit(.UnitType, SelectedParam.Units))
                     End If
                 End With
             Next
@@ -1819,7 +2002,7 @@ Module Workspace_Layers_Module
 
                 ' Add Units
                 If UnitsExist(ColorMapInfoRecord.Units) Then
-                    TempString = "(" & GetCustomDisplayUnit(ColorMapInfoRecord.Units) & ")"
+                    TempString = "(" & GetCustomDisplayUnit(GetOutputParamGroupFromGroupNumber(ColorMapInfoRecord.Group)(Math.Abs(ColorMapInfoRecord.ParamID)).UnitType, ColorMapInfoRecord.Units) & ")"
                     LBL_ColorMapLegend.AddText(TempString, curFont, False, ContentAlignment.MiddleCenter, Color.Black, Color.Empty, LinePadding)
                 End If
 
@@ -3259,6 +3442,16 @@ Module Workspace_Layers_Module
     Friend CurrentDisplayTextApplyJctTags As New List(Of Integer) 'All of the current Jct Tags user has selected to apply display label
 
     Friend DisplayTextSpecByLayer As New Dictionary(Of Integer, LayerDisplayTextSpecification)
+
+    ''' <summary>
+    ''' The unit filter levels of the parameter lists (ParameterSpecs.UnitFilter) and of each unit
+    ''' (CUnitType.CommonLevel): common units only, or the complete list. A unit whose level was
+    ''' never set counts as common.
+    ''' </summary>
+    Friend Enum unitcommonlevelEnum
+        unitcommonlevelCommon = 0
+        unitcommonlevelComplete = 1
+    End Enum
 
     Dim SkipSIUnits As Boolean 'Do not convert any units to SI (used for the UpdateAllLayerParametersOnUnitsysChange)
     Dim SkipImpUnits As Boolean 'Do not convert any units to  US  (used for the UpdateAllLayerParametersOnUnitsysChange)

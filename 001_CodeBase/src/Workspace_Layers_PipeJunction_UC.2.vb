@@ -23,7 +23,7 @@ Partial Public Class Workspace_Layers_PipeJunction_UC
         Me.Hide()
     End Sub
     Private Sub tb_PipesSpecial_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles tb_PipesSpecial.Click
-        Dim SpecialForm As New SelectSpecial_Form(False)
+        Dim SpecialForm As New SelectSpecialForm()
         ' Object type 2 limits the dialog to pipes, matching the pipe type code in the layer rows.
         SpecialForm.AllowOnlyObjType = 2
         ' Positions are matched one to one: tree row j sets list item j. The tree is sorted by
@@ -59,7 +59,7 @@ Partial Public Class Workspace_Layers_PipeJunction_UC
         End If
     End Sub
     Private Sub tb_JunctionsSpecial_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles tb_JunctionsSpecial.Click
-        Dim SpecialForm As New SelectSpecial_Form(False)
+        Dim SpecialForm As New SelectSpecialForm()
         ' Object type 1 limits the dialog to junctions.
         SpecialForm.AllowOnlyObjType = 1
 

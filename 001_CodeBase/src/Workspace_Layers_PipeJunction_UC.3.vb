@@ -43,15 +43,15 @@ Partial Public Class Workspace_Layers_PipeJunction_UC
                     ' A type not listed here leaves Tagtext as Nothing. That joins as an empty
                     ' string, so the row reads as the tag number followed by "<>".
                     Select Case JctTagRegister(JctTagRegister.GetTagRegIndex(JctTag)).ObjJctType
-                        Case = JunctionType.undefined
+                        Case = JunctionTypeEnum.Undefined
                             Tagtext = "Undefined"
-                        Case = JunctionType.Junction
+                        Case = JunctionTypeEnum.BRANCH
                             Tagtext = "Junction"
-                        Case = JunctionType.WWM
+                        Case = JunctionTypeEnum.NO_TYPE
                             Tagtext = "WWM"
-                        Case = JunctionType.Tank
+                        Case = JunctionTypeEnum.TANK
                             Tagtext = "Tank"
-                        Case = JunctionType.ODC
+                        Case = JunctionTypeEnum.NO_TYPE
                             Tagtext = "ODC Tag"
                     End Select
                     Node.SetValue(cl_JctName, JctTag & "    <" & Tagtext & ">")

@@ -48,7 +48,7 @@ Partial Public Class Workspace_Layers_PipeJunction_UC
         Color = WorkspacePref.PipeColor
 
         'Then load All Objects Layer Settings
-        Dim DBObj As CDatabaseObject = DatabaseObj(ModelObjectsEnum.Layer)
+        Dim DBObj As CDatabaseObject = DatabaseObj(1)   ' the program reads its section headers through database object 1
         Dim Sectionheader As String = DBObj.GetDBSectionHeader(5,)
         Dim MajorSect As Integer
         Dim MinorSect As Integer
@@ -154,7 +154,7 @@ Partial Public Class Workspace_Layers_PipeJunction_UC
         Size = JunctionSizesPct(WorkspacePref.JunctionIconSize)
 
         'Then load All Objects Layer Settings
-        Dim DBObj As CDatabaseObject = DatabaseObj(ModelObjectsEnum.Layer)
+        Dim DBObj As CDatabaseObject = DatabaseObj(1)   ' the program reads its section headers through database object 1
         Dim Sectionheader As String = DBObj.GetDBSectionHeader(5,)
         Dim MajorSect As Integer
         Dim MinorSect As Integer

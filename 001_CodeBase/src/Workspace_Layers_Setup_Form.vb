@@ -45,7 +45,7 @@ Public Class Workspace_Layers_Setup_Form
     ''' </summary>
     Friend UC_DisplayTextControl As New WorkspaceLayers_DisplayText_Form
     Friend UC_DisplayTextObjSels As New WorkspaceLayers_DisplayText_ObjSelections_UC
-    Friend UC_ColorMap As New WorkspaceLayers_ColorMap_Form
+    Friend UC_ColorMap As WorkspaceLayers_ColorMap_Form
     Friend UC_Annotation As New WorkspaceLayers_Annotations_UC
 
     ' Loading flag to prevent events from firing inadvertantly during the time 

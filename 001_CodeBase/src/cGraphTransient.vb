@@ -990,6 +990,45 @@ Friend Class cGraphTransient
     End Sub
 
     ''' <summary>
+    ''' One computation station inside a pipe, as the steady-state profile reads it: X is the
+    ''' distance from the pipe's own start in feet, the rest the fluid and heat transfer results at
+    ''' that station.
+    ''' </summary>
+    Private Structure InternalPipeStation
+        Dim X As Single
+        Dim Z, kt, HT_coeff, U_Total As Single
+        Dim Rho_o, rho, Ho, H As Single
+        Dim F, M, Po, p, ReNum, A, cp As Single
+        Dim T_o, T, V, mu, Q As Single
+        Dim wallTemp, OuterSurfTemp As Single
+    End Structure
+
+    ''' <summary>
+    ''' Station n (0 to NumCompSections) of a pipe. The stations split the pipe into equal
+    ''' sections, so X is n sections' length from the pipe's start. This program's steady solver
+    ''' keeps results at the pipe ends only, not at internal stations, so every result here is NaN
+    ''' (no value): the profile shows a gap between a pipe's inlet and outlet values.
+    ''' </summary>
+    Private ReadOnly Property InternalPipeResults(ByVal PipeIndex As Integer, ByVal n As Long) As InternalPipeStation
+        Get
+            Dim Station As InternalPipeStation
+            With Station
+                .X = 0
+                If GlobalMod.PipeObj(PipeIndex).NumCompSections > 0 Then
+                    .X = GlobalMod.PipeObj(PipeIndex).LengthTotalFeet * n / GlobalMod.PipeObj(PipeIndex).NumCompSections
+                End If
+                .Z = Single.NaN : .kt = Single.NaN : .HT_coeff = Single.NaN : .U_Total = Single.NaN
+                .Rho_o = Single.NaN : .rho = Single.NaN : .Ho = Single.NaN : .H = Single.NaN
+                .F = Single.NaN : .M = Single.NaN : .Po = Single.NaN : .p = Single.NaN
+                .ReNum = Single.NaN : .A = Single.NaN : .cp = Single.NaN
+                .T_o = Single.NaN : .T = Single.NaN : .V = Single.NaN : .mu = Single.NaN : .Q = Single.NaN
+                .wallTemp = Single.NaN : .OuterSurfTemp = Single.NaN
+            End With
+            Return Station
+        End Get
+    End Property
+
+    ''' <summary>
     ''' Returns 0 for parameters not listed here.
     ''' </summary>
     Private Function GetInternalParameter(ByVal PipeIndex As Integer, ByVal n As Long, ByVal OutputParameter As GraphProfileEnum) As Single

@@ -55,6 +55,7 @@ Partial Friend Class CPipe
     Public NumberOfEquivLengthTypes As Integer
     Private mvarDesignFactor As Single
 	Public DesignFactorLosses As Single
+	Public DesignFactorLossesTransient As Single
 	Public DesignFactorHeatTransfer As Single
     Private mvarNumParallelPipes As Integer
 	Private mvarPartialFullPct As Single

@@ -372,7 +372,7 @@ Public Class AFTTrackBar
     Protected Overrides Sub OnPaint(e As PaintEventArgs)
         MyBase.OnPaint(e)
 
-        Dim g As Graphics = e.Graphics
+        Dim g As System.Drawing.Graphics = e.Graphics
         Dim h As Integer = ClientSize.Height
         Dim BarHeight As Integer = Math.Max(h \ 3, 2)
         Dim Half As Integer = mThumbSize \ 2
@@ -399,7 +399,7 @@ Public Class AFTTrackBar
     ''' Fills Rect from OuterColor at the top to InnerColor at the middle and back, and outlines
     ''' it with PenColor; corners are rounded by Corner when it is larger than 1.
     ''' </summary>
-    Private Sub FillShape(ByVal g As Graphics, ByVal Rect As Rectangle, ByVal Corner As Size,
+    Private Sub FillShape(ByVal g As System.Drawing.Graphics, ByVal Rect As Rectangle, ByVal Corner As Size,
                           ByVal OuterColor As Color, ByVal InnerColor As Color, ByVal PenColor As Color)
         If Rect.Width <= 0 OrElse Rect.Height <= 0 Then Exit Sub
 

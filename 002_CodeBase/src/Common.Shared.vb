@@ -133,9 +133,10 @@ Partial Module Common
 
     ''' <summary>
     ''' Drops the two-character drive and returns the folder part. "c:\a\b\file.txt" gives "\a\b",
-    ''' and a file in the root gives "\".
+    ''' and a file in the root gives "\". DropDrive False keeps the drive: "c:\a\b".
     ''' </summary>
-    Public Function GetDir(Path1 As String) As String
+    Public Function GetDir(Path1 As String, Optional ByVal DropDrive As Boolean = True) As String
+        Dim Drive As String = Left(Path1, 2)
 
         Path1 = Right(Path1, Len(Path1) - 2)
         If Mid(Path1, Len(Path1), 1) = "\" Then Path1 = Left(Path1, Len(Path1) - 1)
@@ -149,6 +150,7 @@ Partial Module Common
         Else
             Path1 = Left(Path1, position - 1)
         End If
+        If Not DropDrive Then Path1 = Drive & Path1
         GetDir = Path1
 
     End Function

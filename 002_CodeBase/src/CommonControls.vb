@@ -3,14 +3,18 @@
 '                Compiled by the viewer (002) and the main program (001).
 Partial Module CommonControls
 
-    ' Reserved1 to Reserved3 take the three flags that the main program's calls add; they change nothing.
-    Friend Function Change_ComboBox_ListIndex(ByVal Combo As ComboBox, ByVal ComboBox_Text As String, Optional ByVal Reserved1 As Boolean = False, Optional ByVal Reserved2 As Boolean = False, Optional ByVal Reserved3 As Boolean = False) As Boolean
+    ' MatchWord and IgnoreCase find the item as Find_ComboBox_ListIndex does. AddIfMissing adds
+    ' the text to the list when no item matches and selects it.
+    Friend Function Change_ComboBox_ListIndex(ByVal Combo As ComboBox, ByVal ComboBox_Text As String, Optional ByVal MatchWord As Boolean = False, Optional ByVal IgnoreCase As Boolean = False, Optional ByVal AddIfMissing As Boolean = False) As Boolean
 
         Dim OldIndex As Integer
         OldIndex = Combo.SelectedIndex
+        If AddIfMissing AndAlso Find_ComboBox_ListIndex(Combo, ComboBox_Text, MatchWord, IgnoreCase) < 0 Then
+            Combo.Items.Add(Trim(ComboBox_Text))
+        End If
         ' When the text is not found the selection briefly becomes -1 before being restored, so
         ' change handlers can fire twice.
-        Combo.SelectedIndex = Find_ComboBox_ListIndex(Combo, ComboBox_Text)
+        Combo.SelectedIndex = Find_ComboBox_ListIndex(Combo, ComboBox_Text, MatchWord, IgnoreCase)
         If Combo.SelectedIndex < 0 Then
             ' Do not change the unit list selection if the requested list item is not found
             Combo.SelectedIndex = OldIndex
@@ -24,10 +28,10 @@ Partial Module CommonControls
     ''' <summary>
     ''' MinValueType 0 rejects values below MinValue and 1 also rejects MinValue itself.
     ''' MaxValueType 0 rejects values above MaxValue and 1 also rejects MaxValue itself. The minimum
-    ''' messages are worded for a MinValue of 0. Reserved takes the flag that the main program's
-    ''' calls add; it changes nothing.
+    ''' messages are worded for a MinValue of 0. NumberOnly checks only that the entry is a number,
+    ''' as when one of a pair of bounds is given without the other.
     ''' </summary>
-    Friend Sub CheckParameterMagnitude(ByVal TXT_Parameter As Control, ByVal Description As String, ByVal MinValue As Double, ByVal MinValueType As Integer, ByVal MaxValue As Double, ByVal MaxValueType As Integer, ByRef CloseFormFlag As Boolean, Optional ByVal Reserved As Boolean = False)
+    Friend Sub CheckParameterMagnitude(ByVal TXT_Parameter As Control, ByVal Description As String, ByVal MinValue As Double, ByVal MinValueType As Integer, ByVal MaxValue As Double, ByVal MaxValueType As Integer, ByRef CloseFormFlag As Boolean, Optional ByVal NumberOnly As Boolean = False)
         ' *
         '   *  Purpose: Routine checks the input for a numeric entry.
         '   *  'TXT_Parameter' is the parameter TEXT object
@@ -60,7 +64,9 @@ Partial Module CommonControls
                 MsgStr = "Improper entry for " & Description & "."
                 GoTo DoReturn
             End If
-            If LocalValue < MinValue And MinValueType = 0 Then
+            If NumberOnly Then
+                ' Only the number is checked; it is still rewritten in normalized form below.
+            ElseIf LocalValue < MinValue And MinValueType = 0 Then
                 MsgStr = "A negative " & Description & " is not allowed."
                 MsgStr = MsgStr & " Please enter a new " & Description & " that is non-negative."
                 GoTo DoReturn
@@ -112,8 +118,10 @@ DoReturn:
         CloseFormFlag = False
     End Sub
 
-    ' Reserved1 and Reserved2 take the two flags that the main program's calls add; they change nothing.
-    Friend Sub EnableControlsInContainer(ByVal SourceForm As Form, ByVal SourceContainer As GroupBox, ByVal ActionFlag As Boolean, Optional ByVal Reserved1 As Boolean = False, Optional ByVal Reserved2 As Boolean = False)
+    ' ClearContents also empties the text boxes and clears the check boxes inside the container.
+    ' IncludeContainer False leaves the container itself as it is and sets the controls inside it
+    ' instead.
+    Friend Sub EnableControlsInContainer(ByVal SourceForm As Form, ByVal SourceContainer As Control, ByVal ActionFlag As Boolean, Optional ByVal ClearContents As Boolean = False, Optional ByVal IncludeContainer As Boolean = True)
 
         '   *
 
@@ -130,6 +138,14 @@ DoReturn:
         Dim i As Integer
         Dim ControlName As String
         Dim ControlEnabled As Boolean
+
+        If ClearContents Then ClearContainerContents(SourceContainer)
+        If Not IncludeContainer Then
+            For Each Child As Control In SourceContainer.Controls
+                Child.Enabled = ActionFlag
+            Next
+            Exit Sub
+        End If
 
         'Work on all the objects on this form
         For i = 0 To SourceForm.Controls.Count - 1
@@ -159,6 +175,18 @@ DoReturn:
         'Set the state for the container also.
         SourceContainer.Enabled = ActionFlag
         Err().Number = 0
+    End Sub
+
+    Private Sub ClearContainerContents(ByVal Container As Control)
+        For Each Child As Control In Container.Controls
+            If TypeOf Child Is CheckBox Then
+                CType(Child, CheckBox).Checked = False
+            ElseIf TypeOf Child Is TextBox Then
+                Child.Text = ""
+            ElseIf Child.Controls.Count > 0 Then
+                ClearContainerContents(Child)
+            End If
+        Next
     End Sub
 
     ''' <summary>
@@ -331,10 +359,11 @@ DoReturn:
 
     ''' <summary>
     ''' For "psi" or "psf", the first item that equals the text or starts with it wins, so "psia"
-    ''' listed before "psi" is chosen. Reserved1 and Reserved2 take the two flags that the main
-    ''' program's calls add; they change nothing.
+    ''' listed before "psi" is chosen. MatchWord also takes an item that holds the text as a word
+    ''' of its own ("STD" finds "STD (40)" but "XS" not "XXS") when no item equals it; IgnoreCase
+    ''' compares without regard to case.
     ''' </summary>
-    Public Function Find_ComboBox_ListIndex(Combo As ComboBox, ByVal ComboBox_Text As String, Optional ByVal Reserved1 As Boolean = False, Optional ByVal Reserved2 As Boolean = False) As Integer
+    Public Function Find_ComboBox_ListIndex(Combo As ComboBox, ByVal ComboBox_Text As String, Optional ByVal MatchWord As Boolean = False, Optional ByVal IgnoreCase As Boolean = False) As Integer
 
         ' Return the index in the list that contains "ComboBox_Text", -1 if it does not exist
 
@@ -353,7 +382,7 @@ DoReturn:
         End If
 
         For i = 0 To Combo.Items.Count - 1
-            If ComboBox_Text = Combo.Items(i).ToString Then
+            If String.Equals(ComboBox_Text, Combo.Items(i).ToString, If(IgnoreCase, StringComparison.OrdinalIgnoreCase, StringComparison.Ordinal)) Then
                 Find_ComboBox_ListIndex = i
                 Exit Function
             ElseIf CheckPsiFlag Then
@@ -369,8 +398,30 @@ DoReturn:
             End If
         Next i
 
+        If MatchWord And Len(ComboBox_Text) > 0 Then
+            For i = 0 To Combo.Items.Count - 1
+                If HoldsWord(Combo.Items(i).ToString, ComboBox_Text, IgnoreCase) Then
+                    Find_ComboBox_ListIndex = i
+                    Exit Function
+                End If
+            Next i
+        End If
+
         Find_ComboBox_ListIndex = -1
 
+    End Function
+
+    ' Whether Text holds Word with no letter or digit right before or after it.
+    Private Function HoldsWord(ByVal Text As String, ByVal Word As String, ByVal IgnoreCase As Boolean) As Boolean
+        Dim Comparison As StringComparison = If(IgnoreCase, StringComparison.OrdinalIgnoreCase, StringComparison.Ordinal)
+        Dim Position As Integer = Text.IndexOf(Word, Comparison)
+        Do While Position >= 0
+            Dim Before As Boolean = Position = 0 OrElse Not Char.IsLetterOrDigit(Text(Position - 1))
+            Dim After As Boolean = Position + Word.Length >= Text.Length OrElse Not Char.IsLetterOrDigit(Text(Position + Word.Length))
+            If Before And After Then Return True
+            Position = Text.IndexOf(Word, Position + 1, Comparison)
+        Loop
+        Return False
     End Function
 
     Public Function Find_ListBox_ItemData_ListIndex(ByVal LocalList As AFTListBox, ByVal ListItemData As Long) As Integer
@@ -398,10 +449,10 @@ DoReturn:
     End Function
 
     ''' <summary>
-    ''' Same matching rule as Find_ComboBox_ListIndex, including the "psi" and "psf" prefix match.
-    ''' Reserved1 and Reserved2 as there.
+    ''' Same matching rule as Find_ComboBox_ListIndex, including the "psi" and "psf" prefix match,
+    ''' MatchWord and IgnoreCase.
     ''' </summary>
-    Public Function Find_ListBox_ListIndex(ByVal List1 As ListBox, ByVal ListBox_Text As String, Optional ByVal Reserved1 As Boolean = False, Optional ByVal Reserved2 As Boolean = False) As Integer
+    Public Function Find_ListBox_ListIndex(ByVal List1 As ListBox, ByVal ListBox_Text As String, Optional ByVal MatchWord As Boolean = False, Optional ByVal IgnoreCase As Boolean = False) As Integer
 
         '   *
         '   *  Purpose: Return the index in the list that contains 'ListBox_Text'.
@@ -424,7 +475,7 @@ DoReturn:
 
         With List1
             For i = 0 To .Items.Count - 1
-                If ListBox_Text = .Items(i) Then
+                If String.Equals(ListBox_Text, .Items(i).ToString, If(IgnoreCase, StringComparison.OrdinalIgnoreCase, StringComparison.Ordinal)) Then
                     Find_ListBox_ListIndex = i
                     Exit Function
                 ElseIf CheckPsiFlag Then
@@ -439,6 +490,14 @@ DoReturn:
                     End If
                 End If
             Next i
+            If MatchWord And Len(ListBox_Text) > 0 Then
+                For i = 0 To .Items.Count - 1
+                    If HoldsWord(.Items(i).ToString, ListBox_Text, IgnoreCase) Then
+                        Find_ListBox_ListIndex = i
+                        Exit Function
+                    End If
+                Next i
+            End If
         End With
 
         Find_ListBox_ListIndex = -1

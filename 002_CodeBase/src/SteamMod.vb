@@ -214,7 +214,7 @@ Module SteamMod
             Case 1
                 Pres = ConvertPressure(InValue, InUnits, "MPa")
             Case 2
-                Temp = ConvertTemperature(InValue, InUnits, "deg. K", False)
+                Temp = ConvertTemperature(InValue, InUnits, "deg. K")
             Case 3
                 ' Enthalpy goes through Btu/lbm as the common base before conversion to kJ/kg.
                 ' Entropy and density follow the same pattern.

@@ -17,6 +17,11 @@ Namespace C1.Win.C1FlexGrid
         Public Sub New(ByVal row As Integer, ByVal col As Integer)
             MyBase.New(row, col)
         End Sub
+        ' The edit of the cell, already cancelled when cancel is True.
+        Public Sub New(ByVal row As Integer, ByVal col As Integer, ByVal cancel As Boolean)
+            MyBase.New(row, col)
+            Me.Cancel = cancel
+        End Sub
     End Class
 
     Public Class BeforeMouseDownEventArgs

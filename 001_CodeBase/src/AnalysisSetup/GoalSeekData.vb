@@ -11,7 +11,7 @@ Namespace AnalysisSetup
 #Region "Variable declarations"
 
         Friend fn As Optimization_Mod.OptimizationInfo
-        Friend GoalSeekManager As GSCMgr
+        Friend GoalSeekManager As CgscManager
 
 #End Region
 #Region "Constructor/destructor"
@@ -20,7 +20,7 @@ Namespace AnalysisSetup
 
             ' Both targets are created before CopyMeFrom so there is an object to copy into.
             fn = New Optimization_Mod.OptimizationInfo
-            GoalSeekManager = New GSCMgr
+            GoalSeekManager = New CgscManager
             fn.CopyMeFrom(Optimization_Mod.GSCData)
             GoalSeekManager.CopyMeFrom(GSCManager)
 
@@ -54,7 +54,7 @@ Namespace AnalysisSetup
 
         Friend Overrides Function IsEquivalentTo(ByVal GoalSeekDataIn As DataSection, Optional ByVal SubSection As Section = Section.ALL_SECTIONS_IN_GROUP) As Boolean
             Dim GoalSeekDataObj As GoalSeekData
-            Dim CurrentGoalSeekMgr As GSCMgr
+            Dim CurrentGoalSeekMgr As CgscManager
 
             GoalSeekDataObj = TryCast(GoalSeekDataIn, GoalSeekData)
 
