@@ -518,7 +518,7 @@ Module AFTAPI
 
                 With CustomFluidObj(i)
                     If .FluidType = 1 And .FluidName = FluidName Then
-                        System.CopyMeFromBasicData(CustomFluidObj(i))
+                        System.CopyMeFromFluidData(CustomFluidObj(i))
                         FluidIndex = i
                         .SetUpCustomData(TmpSG, True)
 
@@ -1116,7 +1116,7 @@ Module AFTAPI
                 JctObj(Index).UpdateJctLabel(True)
 
                 'Update Undo TItle
-                UndoRedoManager.FinalizeUndoSet(False)
+                UpdateEditMenus()
 
                 'Snap Junction to grid if needed
                 Dim duplicateAdded As Boolean = False
@@ -1135,7 +1135,7 @@ Module AFTAPI
                     ModelChangeEffect(-1, True, False) 'Junction Created
 
                     If FORMMenus.tb_View_ShowObjectStatus.Pressed Then
-                        AutoConnectAll(True, False)
+                        AutoConnectAll(True)
                     End If
 
                     JctChangeEffect(Index, True)
@@ -1229,13 +1229,13 @@ Module AFTAPI
                 'Call appropriate change parameters function
                 If SetInfo.ObjectInfo.Type = AFTAPI.ObjectType.Pipe Then
                     If TypeOf SetInfo.UserValue Is String Then
-                        PipeObj(SetInfo.ObjectInfo.Index).ChangePipeParams(SetInfo.ParamInfo.ChangeParamEquivalentID, ChangeCodeEnum.chngSetStringTo, CSng(0), CInt(0), CStr(SetInfo.UserValue), SetInfo, SetInfo.UserUnits)
+                        PipeObj(SetInfo.ObjectInfo.Index).ChangePipeParams(SetInfo.ParamInfo.ChangeParamEquivalentID, ChangeCodeEnum.chngSetStringTo, CSng(0), CInt(0), CStr(SetInfo.UserValue))
                     Else
-                        PipeObj(SetInfo.ObjectInfo.Index).ChangePipeParams(SetInfo.ParamInfo.ChangeParamEquivalentID, SetInfo.ChangeCodeEquivalentID, CSng(SetInfo.UserValue), CInt(SetInfo.UserValue), CStr(SetInfo.UserValue), SetInfo, SetInfo.UserUnits)
+                        PipeObj(SetInfo.ObjectInfo.Index).ChangePipeParams(SetInfo.ParamInfo.ChangeParamEquivalentID, SetInfo.ChangeCodeEquivalentID, CSng(SetInfo.UserValue), CInt(SetInfo.UserValue), CStr(SetInfo.UserValue))
                     End If
 
                 ElseIf SetInfo.ObjectInfo.Type = AFTAPI.ObjectType.Junction Then
-                    JctObj(SetInfo.ObjectInfo.Index).ChangeJctParams(SetInfo.ParamInfo.ChangeParamEquivalentID, SetInfo.ChangeCodeEquivalentID, SetInfo.UserValue, CInt(SetInfo.UserValue), CStr(SetInfo.UserValue), SetInfo, SetInfo.UserUnits)
+                    JctObj(SetInfo.ObjectInfo.Index).ChangeJctParams(SetInfo.ParamInfo.ChangeParamEquivalentID, SetInfo.ChangeCodeEquivalentID, SetInfo.UserValue, CInt(SetInfo.UserValue), CStr(SetInfo.UserValue))
                 End If
 
             End If
@@ -1287,7 +1287,7 @@ Module AFTAPI
 
                 If Overwrite Then
                     'Overwrite model
-                    Call Dialog_Mod.SaveBuildFile(0, 0, True, False, True, Nothing)
+                    Call Dialog_Mod.SaveBuildFile(0, 0, True)
                     Exit Try
                 End If
 
@@ -1329,7 +1329,7 @@ Module AFTAPI
 
                 'Call the save model callback
                 If Path.Length = 0 Then FullPath = Nothing
-                Call Dialog_Mod.SaveBuildFile(0, 0, True, False, True, FullPath)
+                Call Dialog_Mod.SaveBuildFile(0, 0, True)
 
                 'Lock aft3prj file
                 LockBuildFile(True, "")

@@ -760,4 +760,92 @@ Partial Friend Class AddLossPipeForm
 
     End Sub
 
+
+    ''' <summary>
+    ''' Shows in LBL_LossK_AreaChanges the K of the area change the form describes: the change
+    ''' type (FRA_AreaChangeTypes), the area ratio and, for a conical change, its angle (an abrupt
+    ''' change passes angle 0).
+    ''' </summary>
+    Private Sub CurrentAC_K()
+        Dim Angle As Integer
+
+        If OPT_Shape_Abrupt.Checked Then
+            Angle = 0
+        Else
+            Angle = CInt(Val(CMB_AreaChangeAngle.Text))
+        End If
+
+        LBL_LossK_AreaChanges.Text = ToSTR(Calc_PipeAreaChange_K(GetOption(FRA_AreaChangeTypes, -1), Angle, CSng(Val(CMB_AreaChangeAreaRatio.Text))))
+
+    End Sub
+
+    ''' <summary>
+    ''' Shows picture ImageIndex in a tab's picture box. Image set 0 is the area change pictures
+    ''' (IML_AreaChange, one a change type, in IMG_Component_AreaChanges); the form holds no
+    ''' pictures for the items of the other tabs, so there (TabPageNumber) the box is hidden, as
+    ''' it is when the list has no picture ImageIndex.
+    ''' </summary>
+    Private Sub ChangeImage(ByVal ImageIndex As Integer, ByVal TabPageNumber As Integer)
+        Dim Pic As System.Windows.Forms.PictureBox
+
+        If TabPageNumber = 0 Then
+            If ImageIndex >= 0 And ImageIndex < IML_AreaChange.Images.Count Then
+                IMG_Component_AreaChanges.Image = IML_AreaChange.Images(ImageIndex)
+                IMG_Component_AreaChanges.Visible = True
+            Else
+                IMG_Component_AreaChanges.Visible = False
+            End If
+        ElseIf TabPageNumber < TAB_Losses.TabPages.Count Then
+            For Each Pic In New System.Windows.Forms.PictureBox() {IMG_Component_Bends, IMG_Component_Valves, IMG_Component_CheckValves, IMG_Component_Orifices, IMG_Component_EntranceExits, IMG_Component_Others, IMG_Component_Flanges}
+                If TAB_Losses.TabPages(TabPageNumber).Contains(Pic) Then Pic.Visible = False
+            Next Pic
+        End If
+
+    End Sub
+
+    ''' <summary>
+    ''' Hides the item rows (outline level ItemLevel) whose source letter (the cell data of
+    ''' SourceCol) is not in ShowStrings, and, when FavoriteCol is 0 or more, the items whose check
+    ''' box in that column is not checked. Type and subtype rows left with no shown item are hidden
+    ''' too. The grid then scrolls to row TopRow.
+    ''' </summary>
+    Private Sub CollapseGridToUsed(ByRef LocalGrid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic, ByVal ItemLevel As Integer, ByVal SourceCol As Integer, ByVal ShowStrings As String, ByVal TopRow As Integer, ByVal FavoriteCol As Integer)
+        Dim r As Integer
+        Dim k As Integer
+        Dim Letter As String
+        Dim ShowRow As Boolean
+
+        With LocalGrid
+            ' Items first.
+            For r = 1 To .Rows - 1
+                If .RowOutlineLevel(r) = ItemLevel Then
+                    Letter = CStr(.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpData, r, SourceCol))
+                    ShowRow = Len(Letter) > 0 And InStr(ShowStrings, Letter) > 0
+                    If ShowRow And FavoriteCol >= 0 Then
+                        ShowRow = (.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpChecked, r, FavoriteCol) = C1.Win.C1FlexGrid.Classic.CellCheckedSettings.flexChecked)
+                    End If
+                    .RowHidden(r) = Not ShowRow
+                End If
+            Next r
+
+            ' Then each type or subtype row: shown when an item below it (up to the next row of its
+            ' level or higher) is shown.
+            For r = 1 To .Rows - 1
+                If .RowOutlineLevel(r) < ItemLevel Then
+                    ShowRow = False
+                    For k = r + 1 To .Rows - 1
+                        If .RowOutlineLevel(k) <= .RowOutlineLevel(r) Then Exit For
+                        If .RowOutlineLevel(k) = ItemLevel And Not .RowHidden(k) Then
+                            ShowRow = True
+                            Exit For
+                        End If
+                    Next k
+                    .RowHidden(r) = Not ShowRow
+                End If
+            Next r
+
+            If TopRow >= 0 And TopRow < .Rows Then .TopRow = TopRow
+        End With
+
+    End Sub
 End Class

@@ -19,7 +19,7 @@ Partial Public Class AdvOptCtrl
                 TAB_Specs.SelectedTab = TAB_GradientMethodControl
                 Call EnableControlsInContainer(Me, _FRM_TabFolder_1, False, False, True)
                 LoadGA = False
-                If OptimizationData.OptimizeLevel = OptLevelEnum.Discrete Then
+                If OptimizationData.OptimizeLevel = OptLevelEnum.optlevelDiscrete Then
                     ' For SequentialQuadratic at discrete level, the continuous penalty stays
                     ' editable, as in the DiscreteBranchAndBound case. Only the branch-and-bound
                     ' count and discretes-around-penalty controls are disabled, not all of

@@ -183,15 +183,16 @@ Partial Friend Class AreaChangeForm
 		Dim Cancel As Boolean = False
 		' The angle is checked on every edit against 0 to 180. A failure clears CloseFormFlag, and
 		' the loss is recalculated only when the value passes.
-		CheckParameterMagnitudeAsValue(TXT_Angle.Text, "Area Change Angle", 0, 0, 180, 0, Cancel, "", False)
+		CheckParameterMagnitudeAsValue(TXT_Angle.Text, "Area Change Angle", 0, 0, 180, 0, False, "", Cancel)
 		If Cancel Then CloseFormFlag = False Else UpdateLossValue()
 	End Sub
 	
 	Private Sub TXT_Angle_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles TXT_Angle.Leave
-		Dim Cancel As Boolean = False
-		' The same 0 to 180 check runs again when focus leaves the box.
-		CheckParameterMagnitude(TXT_Angle, "Area Change Angle", 0, 0, 180, 0, Cancel, False)
-		If Cancel Then CloseFormFlag = False Else UpdateLossValue()
+		Dim AngleOK As Boolean = True
+		' The same 0 to 180 check runs again when focus leaves the box (the check clears AngleOK
+		' when it rejects the angle).
+		CheckParameterMagnitude(TXT_Angle, "Area Change Angle", 0, 0, 180, 0, AngleOK, False)
+		If Not AngleOK Then CloseFormFlag = False Else UpdateLossValue()
 	End Sub
 	
 	Private Sub TXT_Loss_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles TXT_Loss.KeyDown

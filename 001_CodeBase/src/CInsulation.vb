@@ -332,11 +332,11 @@ Friend Class CInsulation
 		
 		Select Case propertyIndex
 			Case 0
-				PhysicalPropertyUnitFamily = NumberUnitEnum.DensityUnit
+				PhysicalPropertyUnitFamily = DENSITY_UNITS
 			Case 1
-				PhysicalPropertyUnitFamily = NumberUnitEnum.RValueUnit
+				PhysicalPropertyUnitFamily = THERM_RESISTANCE_UNITS
 			Case 2
-				PhysicalPropertyUnitFamily = NumberUnitEnum.ThermalConductivityUnit
+				PhysicalPropertyUnitFamily = CONDUCTIVITY_UNITS
 		End Select
 		
 	End Function

@@ -35,6 +35,8 @@ Friend Class CJctBranch
     ' Loss factors into and out of the junction, one per connected pipe (1-based, in pipe order).
     Private mvarK_In() As Single
     Private mvarK_Out() As Single
+    Private mvarElevationDelta(0) As Single
+    Public Property ElevationDeltaUnits As String
     ' Two transient data sets, 0 the first and 1 the second; they exist after InitializeJctType.
     Private mvarTransientData(1) As CRawDataSet
     ' 0 transient values are absolute, 1 a percent of the steady value.
@@ -113,6 +115,22 @@ Friend Class CJctBranch
         Set(ByVal Value As Integer)
             mvarTransientSpecialCondition = Value
             If ParentJctIndex > 0 Then JctObj(ParentJctIndex).TransientSpecialCondition = mvarTransientSpecialCondition
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' The elevation change from the branch to the end of pipe slot Index (1-based in the parent's
+    ''' pipe order), in ElevationDeltaUnits; as K_In, a slot past the stored ones reads 0 and grows
+    ''' the list when written.
+    ''' </summary>
+    Public Property ElevationDelta(ByVal Index As Integer) As Single
+        Get
+            If Index >= 1 And Index <= UBound(mvarElevationDelta) Then ElevationDelta = mvarElevationDelta(Index)
+        End Get
+        Set(ByVal Value As Single)
+            If Index < 1 Then Exit Property
+            If Index > UBound(mvarElevationDelta) Then ReDim Preserve mvarElevationDelta(Index)
+            mvarElevationDelta(Index) = Value
         End Set
     End Property
 

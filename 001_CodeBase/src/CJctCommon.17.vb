@@ -554,4 +554,58 @@ Partial Friend Class CJctCommon
         Return Mach * Math.Sqrt(Gamma * gc / (Z * Rg)) * (1 + (Gamma - 1) / 2 * Mach ^ 2) ^ (-(Gamma + 1) / (2 * (Gamma - 1)))
     End Function
 
+    ''' <summary>
+    ''' The text of the transient calculation grid message MessageID with its %1, %2 and %3
+    ''' replaced by Param1 to Param3; ShowMarker puts the message's ">>" marker in front. Message
+    ''' 2566 (DI_MAIN_108) tells of an event added to a junction; an unknown message gives "".
+    ''' </summary>
+    Private Function FullTransGridMessage(ByVal MessageID As Integer, ByVal Param1 As String, ByVal Param2 As String, ByVal Param3 As String, ByVal ShowMarker As Boolean) As String
+        Dim Message As String
+
+        Select Case MessageID
+            Case 2566
+                Message = "Added Event ""%1""; Time = %2  Diagram ID %3"
+            Case Else
+                Return ""
+        End Select
+        Message = Replace(Replace(Replace(Message, "%1", Param1), "%2", Param2), "%3", Param3)
+        If ShowMarker Then Message = ">>  " & Message
+        Return Message
+    End Function
+
+    ''' <summary>
+    ''' The junction's design alert limits on graph parameter ParamID of the transient output of
+    ''' object type XTSObjType: for each parameter of the junction's alert sets of that object type
+    ''' with that parameter, the set's name, whether it is a maximum or a minimum, and the limit in
+    ''' the base units of its unit family (the units the graph's data is scaled from).
+    ''' </summary>
+    Public Function GetAllXTSJunctionDesignAlertsMatchingGraphParam(ByVal ParamID As Integer, ByVal XTSObjType As COMPDATA.objtypesEnum) As List(Of Tuple(Of String, MaxMinEnum, Single))
+        Dim Alerts As New List(Of Tuple(Of String, MaxMinEnum, Single))
+        Dim iAlert, iParam As Integer
+        Dim iDASetIndex As Integer
+        Dim UnitFamilyIndex As Integer
+        Dim LimitValue As Single
+
+        For iAlert = 1 To NumDesignAlerts
+            iDASetIndex = COMPDATA.DesignAlertMgr.GetDAIndexFromSetID(mvarDesignAlertSetID(iAlert))
+            If iDASetIndex > 0 Then
+                With COMPDATA.DesignAlertMgr.DesignAlertSet(iDASetIndex)
+                    If .DASetObjType = XTSObjType Then
+                        For iParam = 1 To .NumDesignAlertParams
+                            If .DesignAlertParam(iParam).Parameter = ParamID Then
+                                LimitValue = .DesignAlertParam(iParam).Value
+                                UnitFamilyIndex = UNITS.GetUnitFamilyIndexFromUnitName(.DesignAlertParam(iParam).Units)
+                                If UnitFamilyIndex > 0 Then
+                                    LimitValue = LimitValue * UNITS.GetConversionFactor(UnitFamilyIndex, .DesignAlertParam(iParam).Units, UnitFamily(UnitFamilyIndex).BaseUnit)
+                                End If
+                                Alerts.Add(Tuple.Create(.DASetName, CType(.DesignAlertParam(iParam).MinMax, MaxMinEnum), LimitValue))
+                            End If
+                        Next iParam
+                    End If
+                End With
+            End If
+        Next iAlert
+        Return Alerts
+    End Function
+
 End Class

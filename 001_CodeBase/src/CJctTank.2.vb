@@ -3,6 +3,10 @@ Option Explicit On
 
 Partial Friend Class CJctTank
 
+    ' The location of the junction's own elevation (CJctCommon.JctElevation), from which the
+    ' pipe depths are measured.
+    Private Const SI As Integer = 1
+
     ' Difference methods of the tank equations.
     Private Enum DiffMethodEnum
         diffmethodExplicitBE = 0

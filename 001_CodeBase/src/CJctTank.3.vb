@@ -343,6 +343,88 @@ Partial Friend Class CJctTank
     End Sub
 
     ''' <summary>
+    ''' The tank's own fields in the order ParseJctTypeData reads them, each preceded by a comma.
+    ''' CustomJctDataOnly leaves out the per-pipe data, the cost and optimization fields and the
+    ''' transient data, as a custom junction keeps none of them.
+    ''' </summary>
+    Public Function BuildJctTypeData(Optional ByRef CustomJctDataOnly As Boolean = False) As String
+        Dim I As Integer
+        Dim tStr As New System.Text.StringBuilder
+
+        If EXE_Mode Then On Error Resume Next
+
+        If Not CustomJctDataOnly Then
+            For I = 1 To NumJctTypePipes
+                tStr.Append("," & CDecimalWrite(ToSTR(mvarK_In(I))))
+                tStr.Append("," & CDecimalWrite(ToSTR(mvarK_Out(I))))
+                tStr.Append("," & CDecimalWrite(ToSTR(mvarLossType(I))))
+                tStr.Append("," & CDecimalWrite(ToSTR(mvarR_D(I))))
+                tStr.Append("," & CDecimalWrite(ToSTR(mvarPipeDepthElev(I))))
+            Next I
+        End If
+
+        ' The old code number for the length of the tee is no longer used and is written as 0.
+        tStr.Append("," & CDecimalWrite(ToSTR(0)))
+        tStr.Append("," & Trim(DepthUnits))
+        tStr.Append("," & CDecimalWrite(ToSTR(SurfacePressure)))
+        tStr.Append("," & Trim(SurfacePressureUnits))
+        tStr.Append("," & CDecimalWrite(ToSTR(Density)))
+        tStr.Append("," & Trim(DensityUnits))
+        tStr.Append("," & CDecimalWrite(ToSTR(Temperature)))
+        tStr.Append("," & Trim(TemperatureUnits))
+        tStr.Append("," & CDecimalWrite(ToSTR(BalanceEnergy)))
+        tStr.Append("," & CDecimalWrite(ToSTR(BalanceConcentration)))
+        tStr.Append("," & CDecimalWrite(ToSTR(UsePipeElevation)))
+        If Not CustomJctDataOnly Then
+            tStr.Append("," & CDecimalWrite(ToSTR(mvarOptimizeFlag)))
+            tStr.Append("," & RemoveFluidComma(JctCostDBDesc))
+        End If
+        tStr.Append("," & RemoveFluidComma(FluidName))
+        tStr.Append("," & CDecimalWrite(ToSTR(TankType)))
+        tStr.Append("," & CDecimalWrite(ToSTR(LiquidSurfaceType)))
+        tStr.Append("," & CDecimalWrite(ToSTR(LiquidElevation)))
+        tStr.Append("," & Trim(LiquidElevationUnits))
+        tStr.Append("," & CDecimalWrite(ToSTR(KnownParametersInitially)))
+        tStr.Append("," & CDecimalWrite(ToSTR(TankElevationBottom)))
+        tStr.Append("," & Trim(TankElevationBottomUnits))
+        tStr.Append("," & CDecimalWrite(ToSTR(TankHeight)))
+        tStr.Append("," & Trim(TankHeightUnits))
+        tStr.Append("," & CDecimalWrite(ToSTR(UseTankVolumeData)))
+        tStr.Append("," & CDecimalWrite(ToSTR(TankArea)))
+        tStr.Append("," & Trim(TankAreaUnits))
+        tStr.Append("," & CDecimalWrite(ToSTR(PolytropicConstant)))
+        tStr.Append("," & mvarTankVolumeData.BuildDataSetData(True))
+
+        If Not CustomJctDataOnly Then
+            tStr.Append("," & CDecimalWrite(ToSTR(TransientModel)))
+            tStr.Append("," & CDecimalWrite(ToSTR(PctDependentValues)))
+            tStr.Append("," & CDecimalWrite(ToSTR(TransientSpecialCondition)))
+            tStr.Append("," & CDecimalWrite(ToSTR(mvarRepeatTransient(0))))
+            tStr.Append("," & CDecimalWrite(ToSTR(mvarRepeatTransient(1))))
+            tStr.Append("," & CDecimalWrite(ToSTR(AbsoluteTime)))
+            For I = 0 To 1
+                tStr.Append("," & CDecimalWrite(ToSTR(mvarEventParameter(I))))
+                tStr.Append("," & CDecimalWrite(ToSTR(mvarEventOperator(I))))
+                tStr.Append("," & CDecimalWrite(ToSTR(mvarEventValue(I))))
+                tStr.Append("," & Trim(mvarEventValueUnits(I)))
+                tStr.Append("," & CDecimalWrite(ToSTR(mvarEventFirstLocation(I))))
+                tStr.Append("," & CDecimalWrite(ToSTR(mvarEventFirstObject(I))))
+                tStr.Append("," & CDecimalWrite(ToSTR(mvarEventSecondLocation(I))))
+                tStr.Append("," & CDecimalWrite(ToSTR(mvarEventSecondObject(I))))
+            Next I
+            tStr.Append("," & mvarTransientData(0).BuildDataSetData(True))
+            tStr.Append("," & mvarTransientData(1).BuildDataSetData(True))
+
+            tStr.Append("," & CDecimalWrite(ToSTR(PressureMax)))
+            tStr.Append("," & Trim(PressureMaxUnits))
+            tStr.Append("," & CDecimalWrite(ToSTR(PressureMin)))
+            tStr.Append("," & Trim(PressureMinUnits))
+        End If
+
+        BuildJctTypeData = tStr.ToString()
+    End Function
+
+    ''' <summary>
     ''' Fields are read one after another from DataString, with IPos advancing past each one, so
     ''' this order must match the writer field for field. When ConvertFromVer is 2 the fields that
     ''' data lacks are skipped rather than defaulted, and they keep whatever values they held before

@@ -651,6 +651,22 @@ Partial Friend Class CJctValve
         End Set
     End Property
 
+    ''' <summary>
+    ''' Adds a row of the percent-open table: at percent open Pct, the Cv or Kv (column 1), the
+    ''' flow area (column 2) and XT (column 3), as the control valve's table holds them.
+    ''' </summary>
+    Public Sub AddOpenPct_Arrow(ByVal Pct As Single, ByVal Cv As Single, ByVal Area As Single, ByVal XT As Single)
+        Dim localSeries As Integer
+
+        If EXE_Mode Then On Error Resume Next
+
+        With mvarOpenPctInfo
+            localSeries = .AddXYData(Pct, Cv, 1, -2, False)
+            localSeries = .AddXYData(Pct, Area, 2, localSeries, False)
+            localSeries = .AddXYData(Pct, XT, 3, localSeries, False)
+        End With
+    End Sub
+
     Public ReadOnly Property LossValue(Optional ByVal diaChangeType As diaChangeEnum = diaChangeEnum.diaInput) As Single
         Get
             ' The input and reduced input types return the user value, and the solver and reduced

@@ -502,10 +502,17 @@ Partial Module COMPDATA
 		Dim LastType As String
 		Dim LastElevation As Single
 		Dim LastElevationUnits As String
+		'Unit filter passed back for windows not dervied from dlgunitform
+		Dim UnitFilter As unitcommonlevelEnum
+		'Unit industry passed back for windows not derived from dlgunitform
+		Dim UnitIndustries As List(Of Integer)
 		Sub Initialize()
 			' An upper bound of 40 gives 41 entries, indices 0 to 40, each Nothing until set. Any
 			' earlier contents are discarded.
 			ReDim PreferredUnits(40)
+			' This replaces the list reference. Copies of the structure made earlier keep the old
+			' list.
+			UnitIndustries = New List(Of Integer)
 		End Sub
 
 	End Structure

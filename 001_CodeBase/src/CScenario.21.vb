@@ -846,7 +846,11 @@ Partial Friend Class CScenario
 
         If OutputTab = 0 Or OutputTab = 13 Then
             NumJctDeltas = NumParentJctDeltas
-            ReDim JctDeltas(System.Math.Max(NumJctDeltas, 5))
+            If NumJctDeltas > 0 Then
+                ReDim JctDeltas(NumJctDeltas)
+            Else
+                ReDim JctDeltas(5)
+            End If
             For I = 1 To NumJctDeltas
                 JctDeltas(I) = ParentJctDeltas(I)
             Next I

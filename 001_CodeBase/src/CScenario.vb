@@ -590,7 +590,7 @@ ABORT_GRAPHICS:
         ' Tags ErrLocation with this module and the error details, shows it through READMOD, then
         ' leaves without raising the error again.
         objstr = New clsString(ErrLocation)
-        objstr.Append("[MODULE: GIO.CScenario]" & GetErrorInfo(Err))
+        objstr.Add("[MODULE: GIO.CScenario]" & GetErrorInfo(Err))
         ErrLocation = objstr.Data
         objstr = Nothing
 

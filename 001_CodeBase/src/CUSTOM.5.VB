@@ -65,6 +65,52 @@ Partial Module CUSTOM
 
     End Sub
 	
+    ' The names of the insulations of every database whose insulation section is connected (the
+    ' first field of each record). Each becomes a custom insulation that knows its database, so
+    ' SetUpCustomData can load the rest of its data when it is needed.
+    Friend Sub ReadInsulationNames()
+        Dim FileNum As Integer
+        Dim FileOK As Integer
+        Dim NumItems As Integer
+        Dim LineIn As String
+        Dim IPos As Integer
+        Dim ItemName As String = ""
+        Dim ErrFlag As Integer
+        Dim i, j As Integer
+
+        NumCustomInsulations = 0
+        ReDim CustomInsulationObj(0)
+
+        For j = 1 To NumDatabases
+            If DatabaseObj(j).IsDBFieldConnected(16) Then
+                FileNum = FreeFile()
+                FileOpen(FileNum, DatabaseObj(j).FileName, OpenMode.Input, OpenAccess.Default, OpenShare.Shared)
+                FindHeading(FileNum, DatabaseObj(1).GetDBSectionHeader(16, False), FileOK, False, False)
+                If FileOK = 0 Then
+                    ReadNumberOfItems(FileNum, "Number", NumItems, FileOK, False)
+                    If FileOK = 0 Then
+                        For i = 1 To NumItems
+                            If EOF(FileNum) Then Exit For
+                            LineIn = Trim(LineInput(FileNum))
+                            If Len(LineIn) > 0 Then
+                                IPos = 1
+                                GetStringData(LineIn, IPos, sepTypeEnum.SepTypeComma, ItemName, ErrFlag, True)
+                                If Not EmptyString(ItemName) Then
+                                    NumCustomInsulations = NumCustomInsulations + 1
+                                    ReDim Preserve CustomInsulationObj(NumCustomInsulations)
+                                    CustomInsulationObj(NumCustomInsulations) = New CInsulation
+                                    CustomInsulationObj(NumCustomInsulations).Name = ItemName
+                                    CustomInsulationObj(NumCustomInsulations).DBSourceNum = j
+                                End If
+                            End If
+                        Next i
+                    End If
+                End If
+                FileClose(FileNum)
+            End If
+        Next j
+    End Sub
+
     Friend Sub ReadMaterialList()
 
         RemoveAllMaterials()

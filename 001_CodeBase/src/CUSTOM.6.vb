@@ -291,6 +291,40 @@ Partial Module CUSTOM
 #End Region
 
 #Region "Remove Duplicates from databases"
+    ''' <summary>
+    ''' Gives the junctions JctIndexes(1 to NumJcts) the data of custom component CustomIndex, as a
+    ''' junction window does when a custom component is chosen: the component's data is loaded
+    ''' from its database and set into each junction of the component's type, and the junction takes
+    ''' the component's name. The component's data is unloaded afterwards unless KeepLoaded is
+    ''' set; RefreshLabels redraws the junctions' workspace labels.
+    ''' </summary>
+    Public Sub UpdateCustomJcts(ByVal CustomIndex As Integer, ByVal NumJcts As Integer, ByRef JctIndexes() As Integer, ByVal KeepLoaded As Boolean, ByVal RefreshLabels As Boolean)
+        Dim ErrFlag As Integer
+        Dim CName As String = ""
+        Dim I As Integer
+        Dim JctIndex As Integer
+
+        If EXE_Mode Then On Error Resume Next
+
+        If CustomIndex < 1 Or CustomIndex > NumCustomJcts Then Exit Sub
+
+        For I = 1 To NumJcts
+            JctIndex = JctIndexes(I)
+            If JctIndex > 0 And JctIndex <= MaxJctIndex Then
+                If JctObj(JctIndex).JctType = CustomJctObj(CustomIndex).JctType Then
+                    ' Loaded afresh for each junction, so each junction gets its own copy of the
+                    ' data (SetInternalToCustomJct takes the component's object itself).
+                    CustomJctObj(CustomIndex).SetUpCustomData(ErrFlag, CName)
+                    If ErrFlag <> 0 Then Exit For
+                    JctObj(JctIndex).SetInternalToCustomJct(CustomJctObj(CustomIndex))
+                    JctObj(JctIndex).CustomName = CustomJctObj(CustomIndex).CustomName
+                    If RefreshLabels Then JctObj(JctIndex).UpdateJctLabel(False)
+                End If
+            End If
+        Next I
+        If Not KeepLoaded Then CustomJctObj(CustomIndex).UnloadCustomData()
+    End Sub
+
     Public Function GetCustomCompIndex(ByVal CompName As String) As Integer
         Dim j As Integer
 

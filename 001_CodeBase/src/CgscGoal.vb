@@ -1151,7 +1151,7 @@ Friend Class CgscGoal
     Private Sub UpdateGroupObjectType()
         '
         If Me.ObjectType <> ObjectTypeEnum.ObjectTypeGroup Or Me.ObjectIndex1 = 0 Then
-            Me.GroupMaxMinJctType = GroupTypeEnum.GroupTypeUniformJctType_Base
+            Me.GroupMaxMinJctType = GroupTypeUniformJctType
         Else
             Me.GroupMaxMinJctType = GetGroupType(Me.ObjectIndex1, True)
         End If

@@ -8,6 +8,14 @@ Partial Friend Class CheckValveForm
 	Implements JUNCTION.iSpecWinCurveData
 	Implements JUNCTION.iSpecWinOptimization
 	
+	' The loss models of FRM_LossModel: each option's Tag, stored in LossType.
+	Private Enum LossModelEnum
+		Cv = 0
+		KConstant = 1
+		ResistanceCurve = 3
+		KvConstant = 7
+	End Enum
+	
 	''' <summary>
 	''' Copies every control on the form into FormJctObj.JCheckValve and the junction. In EXE_Mode
 	''' errors are skipped so one bad field does not stop the rest from being saved.
@@ -40,7 +48,7 @@ Partial Friend Class CheckValveForm
 				.DynamicPerformanceType = CJctCheckValve.CheckValveDynamicPerformanceType.none
 			End If
 			
-			' FD, FL and ID are zeroed here and only the Cv and Symmetric branch below sets them
+			' FD, FL and ID are zeroed here and only the Cv and Kv branch below sets them
 			' again, so every other loss model stores 0 and "None" for them.
 			.LossType = GetOption(FRM_LossModel, -1)
 			.FD = 0
@@ -48,10 +56,11 @@ Partial Friend Class CheckValveForm
 			.ID = 0
 			.IDUnits = "None"
 
-            ' K and Known store 0 for the user loss. For the other models, blank text stores -1,
-            ' so an empty entry stays distinct from a typed zero.
+            ' The resistance curve takes no loss value (the loss box is off), so it stores 0 for
+            ' the user loss. For the other models, blank text stores -1, so an empty entry stays
+            ' distinct from a typed zero.
             Select Case .LossType
-                Case HeadLoss.HeadLossModelEnum.K, HeadLoss.HeadLossModelEnum.Known
+                Case LossModelEnum.ResistanceCurve
                     .LossValueUser = 0
                 Case Else
                     If Len(TXT_Loss.Text) > 0 Then
@@ -77,10 +86,10 @@ Partial Friend Class CheckValveForm
 				.CloseVelocityUnits = "None"
 			End If
 			
-			' Cv and Symmetric take the restricted area from TXT_xt, always unitless, and turn
+			' Cv and Kv take the restricted area from TXT_xt, always unitless, and turn
 			' non-positive entries into 0. Other models read the restricted-area box with its
 			' units.
-			If ((.LossType = HeadLoss.HeadLossModelEnum.Cv) Or (.LossType = HeadLoss.HeadLossModelEnum.Symmetric)) Then
+			If ((.LossType = LossModelEnum.Cv) Or (.LossType = LossModelEnum.KvConstant)) Then
 				
 				If (CommonNumbers.CSingle(TXT_xt.Text, False, False) > 0) Then
 					.RestrictedArea = CommonNumbers.CSingle(TXT_xt.Text, False, False)
@@ -149,8 +158,8 @@ Partial Friend Class CheckValveForm
                 ' Row 0 is the header. A row is skipped entirely unless column 1 is numeric.
                 For j = 1 To GRD_LossMultiplier.Rows - 1 'Loop over each row of the grid
                     If (IsNumeric(.get_TextMatrix(j, 1))) Then
-                        If (FormJctObj.JCheckValve.LossType = HeadLoss.HeadLossModelEnum.Cv Or FormJctObj.JCheckValve.LossType = HeadLoss.HeadLossModelEnum.Symmetric) Then
-                            ' Cv and Symmetric read columns 2 to 9. Other models read columns 2 to
+                        If (FormJctObj.JCheckValve.LossType = LossModelEnum.Cv Or FormJctObj.JCheckValve.LossType = LossModelEnum.KvConstant) Then
+                            ' Cv and Kv read columns 2 to 9. Other models read columns 2 to
                             ' 5 and pass 1, 1, 1, 0 for the remaining values. A non-numeric cell
                             ' gets special output flag 3 rather than zero. Indices 0 and 1 of
                             ' LossDblAry are unused.

@@ -25,7 +25,7 @@ Partial Friend Class CheckValveForm
     Private Sub GRD_LossMultiplier_ValidateEdit(ByVal eventSender As System.Object, ByVal eventArgs As C1.Win.C1FlexGrid.ValidateEditEventArgs) Handles GRD_LossMultiplier.ValidateEdit
 
         Dim ErrStr As String
-        Dim bError As Boolean
+        Dim EntryOK As Boolean
         ErrStr = ""
         With GRD_LossMultiplier
             If Len(.EditText) = 0 Then
@@ -38,7 +38,8 @@ Partial Friend Class CheckValveForm
                 Exit Sub
             Else
                 'textbox data holds the number so that we can check it with the standard
-                bError = False
+                ' CheckParameterMagnitude sets the flag False when it rejects the entry.
+                EntryOK = True
                 ' CheckParameterMagnitude checks a textbox, so the grid's edit text is copied into
                 ' TXT_Check for it.
                 TXT_Check.Text = .EditText
@@ -47,9 +48,9 @@ Partial Friend Class CheckValveForm
                     ' Columns 1 and 2 must be above zero. A blank entry skips every check and is
                     ' accepted.
                     Case 1
-                        CommonControls.CheckParameterMagnitude(TXT_Check, "Diameter", 0.0, Above, 0, magnitudeValueTypeEnum.magnitudeGreaterThan, bError)
+                        CommonControls.CheckParameterMagnitude(TXT_Check, "Diameter", 0.0, Above, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, EntryOK)
                     Case 2
-                        CommonControls.CheckParameterMagnitude(TXT_Check, "Multiplier", 0.0, Above, 0, magnitudeValueTypeEnum.magnitudeGreaterThan, bError)
+                        CommonControls.CheckParameterMagnitude(TXT_Check, "Multiplier", 0.0, Above, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, EntryOK)
                     Case 3
                         ' Column 3 is range-checked only for loss-model options 0, 1 and 7, using
                         ' the header text in row 0 as its name. Under any other option, any number
@@ -57,11 +58,11 @@ Partial Friend Class CheckValveForm
                         Select Case CommonControls.GetOption(FRM_LossModel, -1)
                             Case 0, 1, 7
                                 CommonControls.CheckParameterMagnitude(TXT_Check, .TextMatrix(0, 3), 0.0, _
-                                                         Above, 0, magnitudeValueTypeEnum.magnitudeGreaterThan, bError)
+                                                         Above, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, EntryOK)
                         End Select
                 End Select
 
-                If bError Then
+                If Not EntryOK Then
                     eventArgs.Cancel = True
                     Exit Sub
                 End If

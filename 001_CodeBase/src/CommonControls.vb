@@ -172,7 +172,7 @@ Partial Module CommonControls
 
     ' Scales the form's fonts to the screen (SetFonts) and gives Style 0, the program's standard
     ' window, its grids' standard colours: caption cells in the control colour with darker lines.
-    Friend Sub SetFormStyles(ByVal Frm As Form, ByVal Style As Integer)
+    Friend Sub SetFormStyles(ByVal Frm As ContainerControl, ByVal Style As Integer)
         SetFonts(Frm)
         If Style = 0 Then SetGridStyles(Frm.Controls)
     End Sub

@@ -156,16 +156,6 @@ ErrHandler:
 #End Region
 
 
-    ' Material Manager Stuff
-    Friend Function GetMatDBSourceType(ByVal LocalMSTSourceDBIndex As Integer) As DatabaseObject.dbsourcetypeEnum
-        ' Database indices are 1-based. Zero, negative and out-of-range indices fall back to the
-        ' local user source instead of indexing the array.
-        If (LocalMSTSourceDBIndex > 0 And LocalMSTSourceDBIndex <= NumDatabases) Then
-            Return DatabaseObj(LocalMSTSourceDBIndex).DBSourceType
-        Else
-            Return DatabaseObject.dbsourcetypeEnum.dbsourcetypeLocalUser
-        End If
-    End Function
 
     Friend Sub SetRawDataReferences(ByRef JctIndex As Integer)
         'this checks each loop and pump and load variation to find a raw data setting

@@ -552,10 +552,6 @@ Partial Module ComponentData
         'list of preferred units for this model
         Dim PreferredUnits() As String
         Dim SIDefault As Boolean
-        'Unit filter passed back for windows not dervied from dlgunitform
-        Dim UnitFilter As Units_Mod.unitcommonlevelEnum
-        'Unit industry passed back for windows not derived from dlgunitform
-        Dim UnitIndustries As List(Of Integer)
 
         Dim DesignFactorPipe As Single
         Dim DesignFactorPipeLosses As Single
@@ -582,9 +578,6 @@ Partial Module ComponentData
             ' This gives 45 entries, indexed 0 to 44, all Nothing. Any earlier contents are
             ' discarded.
             ReDim PreferredUnits(44)
-            ' This replaces the list reference. Copies of the structure made earlier keep the old
-            ' list.
-            UnitIndustries = New List(Of Integer)
         End Sub
     End Structure
 

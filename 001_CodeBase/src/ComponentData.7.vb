@@ -122,41 +122,6 @@ Partial Module ComponentData
             Return False
         End If
     End Function
-    '''<summary>Maps API Change Type to Change Code Enum Values </summary>
-    Friend Sub MapAPIChangeTypeToChangeCodeEnum(ByRef SetInfo As FileIO_Mod.APISetInfo)
-        ' DataType is compared without regard to case because of Option Compare Text. Any other
-        ' DataType leaves ChangeCodeEquivalentID as it was.
-        Select Case SetInfo.SetType
-            Case AFTAPI.SetType.SetEqualTo
-                If SetInfo.ParamInfo.DataType = "String" Then
-                    SetInfo.ChangeCodeEquivalentID = ChangeCodeEnum.chngSetStringTo
-                ElseIf SetInfo.ParamInfo.DataType = "Single" Then
-                    SetInfo.ChangeCodeEquivalentID = ChangeCodeEnum.chngSetEqualTo
-                ElseIf SetInfo.ParamInfo.DataType = "Integer" Then
-                    SetInfo.ChangeCodeEquivalentID = ChangeCodeEnum.chngSetIntegerTo
-                End If
-            Case AFTAPI.SetType.AddTo
-                If SetInfo.ParamInfo.DataType = "String" Then
-                    SetInfo.ChangeCodeEquivalentID = ChangeCodeEnum.chngAddString
-                ElseIf SetInfo.ParamInfo.DataType = "Single" Then
-                    SetInfo.ChangeCodeEquivalentID = ChangeCodeEnum.chngAddValue
-                ElseIf SetInfo.ParamInfo.DataType = "Integer" Then
-                    SetInfo.ChangeCodeEquivalentID = ChangeCodeEnum.chngAddIntegerValue
-                End If
-            Case AFTAPI.SetType.ChangeByPercentage
-                If SetInfo.ParamInfo.DataType = "String" Then
-                    ' -1 marks a change with no equivalent code; a percentage change is mapped
-                    ' only for Single values.
-                    SetInfo.ChangeCodeEquivalentID = -1
-                ElseIf SetInfo.ParamInfo.DataType = "Single" Then
-                    SetInfo.ChangeCodeEquivalentID = ChangeCodeEnum.chngAddValuePct
-                ElseIf SetInfo.ParamInfo.DataType = "Integer" Then
-                    SetInfo.ChangeCodeEquivalentID = -1
-                End If
-            Case Else
-                SetInfo.ChangeCodeEquivalentID = -1
-        End Select
-    End Sub
 
 
 

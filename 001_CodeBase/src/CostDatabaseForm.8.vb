@@ -268,7 +268,7 @@ Partial Friend Class CostDatabaseForm
 
         ' Knowledge-base cost files are never relinked. For other files, the first loaded database
         ' whose description matches the stored EngDataDescription wins.
-        If Not FileExists(EngineeringDBFilename) And CostFileType <> dbcategoryEnum.dbcategoryKBaseCost Then
+        If Not FileExists(EngineeringDBFilename) And CostFileType <> CDatabaseObject.dbcategoryEnum.dbcategoryKBaseCost Then
             GoodFile = False
             For i = 1 To NumDatabases
                 If DatabaseObj(i).Description = SearchDBName Then
@@ -343,7 +343,7 @@ Partial Friend Class CostDatabaseForm
 
         ' A knowledge-base file is loaded entirely by LoadKBaseFile and returns here. The tab
         ' reset and the material, junction, loss and scale-table reads below are skipped.
-        If CostFileType = dbcategoryEnum.dbcategoryKBaseCost Then
+        If CostFileType = CDatabaseObject.dbcategoryEnum.dbcategoryKBaseCost Then
             Call LoadKBaseFile(FileNum, CostFileType)
             FileClose(FileNum)
             CostDBLoaded = True
@@ -560,7 +560,7 @@ Partial Friend Class CostDatabaseForm
 
         ' Knowledge-base files skip relinking. Otherwise the first database with a matching
         ' description is used, and the file is marked unsaved.
-        If Not FileExists(EngineeringDBFilename) And CostFileType <> dbcategoryEnum.dbcategoryKBaseCost Then
+        If Not FileExists(EngineeringDBFilename) And CostFileType <> CDatabaseObject.dbcategoryEnum.dbcategoryKBaseCost Then
             GoodFile = False
             For i = 1 To NumDatabases
                 If DatabaseObj(i).Description = SearchDBName Then
@@ -629,7 +629,7 @@ Partial Friend Class CostDatabaseForm
 
         ' Knowledge-base files are loaded here in full, skipping the tab reset and the cost
         ' readers below.
-        If CostFileType = dbcategoryEnum.dbcategoryKBaseCost Then
+        If CostFileType = CDatabaseObject.dbcategoryEnum.dbcategoryKBaseCost Then
             Call LoadKBaseFile(FileNum, CostFileType)
             FileClose(FileNum)
             CostDBLoaded = True

@@ -19,11 +19,11 @@ Partial Friend Class CostDatabaseForm
         Dim tempPath As String, longestNodePath As String, ititle As Integer, text1 As String
         Dim msg As String
         Dim saveNow, eof As Boolean
-        Dim NewDB As CDatabaseObject.formatedDB
+        Dim NewDB As CDatabaseObject
         Dim sform As System.Windows.Forms.SaveFileDialog
         Dim fileIndex As Integer
         Dim CanceledFlag As Boolean, Response As MsgBoxResult
-        Dim DatabaseType As CUSTOM.FILETYPEnum
+        Dim DatabaseType As CDatabaseObject.dbcategoryEnum
         Dim keepDoing As Boolean
         Dim line_string As String
         Dim newDBName(), newDBDesc(), newDBFilename(), EngDBFilename() As String
@@ -205,10 +205,10 @@ NormalExit:
      Private Sub BTN_SaveAs_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTN_SaveAs.Click
         Dim tempPath, longestNodePath, ititle, text1 As String, msg As String
         Dim saveNow, eof As Boolean
-        Dim NewDB As CDatabaseObject.formatedDB
+        Dim NewDB As CDatabaseObject
         Dim sform As System.Windows.Forms.SaveFileDialog
         Dim fileIndex As Integer, CanceledFlag As Boolean, Response As MsgBoxResult
-        Dim DatabaseType As CUSTOM.FILETYPEnum
+        Dim DatabaseType As CDatabaseObject.dbcategoryEnum
         Dim keepDoing As Boolean, line_string As String
         Dim newDBName(), newDBDesc(), newDBFilename(), EngDBFilename() As String
         Dim newDBCategory() As CDatabaseObject.dbcategoryEnum

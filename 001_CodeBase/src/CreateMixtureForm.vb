@@ -714,7 +714,7 @@ Partial Friend Class CreateMixtureForm
                 'NonMixture number is the position indicator of this NonMixture in the input list of the available NonMixtures
                 'Fluid_IR is the IR of the NonMixture with POSITION NUMBER "NonMixture number" in the mixture
                 'Non mixture name is fluid name of "NonMixture number" of n NonMixture in the mixture
-                'Mixture fraction is the (single) fraction of the .Fluid_IR NonMixture in the mixture
+                'Mixture fraction is the (single) fraction of the .FluidIR NonMixture in the mixture
                 'Make sure not to set "visible" to true for the mixture components or you'll have a mess
                 'Create mixture fluid fluid names in the treeview
                 mixstring = .CPMixture(i).Fluidname & " (" & ToSTR(100 * .CPMixture(i).MixtureFraction) & "%)"

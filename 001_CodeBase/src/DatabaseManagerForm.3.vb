@@ -300,7 +300,7 @@ Partial Friend Class DatabaseManagerForm
 		' Add the new information to the tree view
 		With COMPDATA.DatabaseObj(COMPDATA.NumDatabases)
 			Select Case .DBCategory
-				Case CDatabaseObject.dbcategoryEnum.dbcategoryPNode
+				Case CDatabaseObject.dbcategoryEnum.dbcategoryEngineering
 					' Add a parent-type node to the tree view.
 					Select Case .DBSourceType
 						Case CDatabaseObject.dbsourcetypeEnum.dbsourcetypeFile
@@ -337,7 +337,7 @@ Partial Friend Class DatabaseManagerForm
 						End Select
 					Next iTemp
 
-				Case CDatabaseObject.dbcategoryEnum.dbcategoryBase, CDatabaseObject.dbcategoryEnum.dbcategoryLocal
+				Case CDatabaseObject.dbcategoryEnum.dbcategoryCost, CDatabaseObject.dbcategoryEnum.dbcategoryMeansCostData, CDatabaseObject.dbcategoryEnum.dbcategoryKBaseCostData
 					' Add a child node to the tree view.
 					Select Case .DBSourceType
 						Case CDatabaseObject.dbsourcetypeEnum.dbsourcetypeFile

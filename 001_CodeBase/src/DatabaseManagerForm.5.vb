@@ -83,7 +83,7 @@ Partial Friend Class DatabaseManagerForm
 			' Connecting a section of a cost database also connects the linked engineering field
 			' in the parent database. A field of 0 or less means there is no linked field, and a
 			' parent index of 0 means no parent was found; either one skips this step.
-			If lConnect = 1 And (DatabaseObj(DBIndex).DBCategory = CDatabaseObject.dbcategoryEnum.dbcategoryCost Or DatabaseObj(DBIndex).DBCategory = CDatabaseObject.dbcategoryEnum.dbcategoryGeneralCost) Then
+			If lConnect = 1 And (DatabaseObj(DBIndex).DBCategory = CDatabaseObject.dbcategoryEnum.dbcategoryCost Or DatabaseObj(DBIndex).DBCategory = CDatabaseObject.dbcategoryEnum.dbcategoryMeansCostData Or DatabaseObj(DBIndex).DBCategory = CDatabaseObject.dbcategoryEnum.dbcategoryKBaseCostData) Then
 				FieldRef = DatabaseObj(DBIndex).GetEngFieldFromCost(FieldRef)
 				If FieldRef > 0 Then
                     Db_Engineering = GetDBIndex(DatabaseObj(DBIndex).DBParentDesc)
@@ -191,7 +191,7 @@ Partial Friend Class DatabaseManagerForm
 		If ShowFullCostInfo Then
 			For Index = 1 To NumDatabases
 				With DatabaseObj(Index)
-					If .DBCategory = CDatabaseObject.dbcategoryEnum.dbcategoryCost Or .DBCategory = CDatabaseObject.dbcategoryEnum.dbcategoryGeneralCost Then
+					If .DBCategory = CDatabaseObject.dbcategoryEnum.dbcategoryCost Or .DBCategory = CDatabaseObject.dbcategoryEnum.dbcategoryMeansCostData Or .DBCategory = CDatabaseObject.dbcategoryEnum.dbcategoryKBaseCostData Then
 						Select Case .DBSourceType
 							Case CDatabaseObject.dbsourcetypeEnum.dbsourcetypeInternal
                                 nd1 = AddNodeToTreeView(Me.TVW_ConnectedDB, .DBParentFileName, .FileName, .Description, 3, Nothing)
@@ -213,7 +213,7 @@ Partial Friend Class DatabaseManagerForm
 			' still reset.
 			For Index = 1 To NumDatabases
 				With DatabaseObj(Index)
-					If .DBCategory = CDatabaseObject.dbcategoryEnum.dbcategoryCost Or .DBCategory = CDatabaseObject.dbcategoryEnum.dbcategoryGeneralCost Then
+					If .DBCategory = CDatabaseObject.dbcategoryEnum.dbcategoryCost Or .DBCategory = CDatabaseObject.dbcategoryEnum.dbcategoryMeansCostData Or .DBCategory = CDatabaseObject.dbcategoryEnum.dbcategoryKBaseCostData Then
 						.InitTempFields()
 					End If
 				End With

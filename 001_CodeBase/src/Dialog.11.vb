@@ -68,6 +68,9 @@ Partial Module Dialog
         If LinePos = 0 Then GoTo ReadError
         OrigFileAppNum = GetAppNumber(VersionString)
         OrigFileVer = GetAppVersion(VersionString)
+        ' The layer conversion of older models reads the file's version from these.
+        OriginalFileAppNum = OrigFileAppNum
+        OriginalFileVersion = OrigFileVer
         LinePos = 0
         Call GetInputLine("Original Version", LinePos, InputVal, ErrMsg)
         If LinePos > 0 Then ProjectOrigAppVer = InputVal Else ProjectOrigAppVer = VersionString

@@ -24,6 +24,12 @@ Friend Class FluidEditListForm
         FluidConstantsRowTc
         FluidConstantsRowAcentricfactor
     End Enum
+    ' The types of the custom fluids in the fluid database (SystemPropertiesForm_Arrow lists them
+    ' as FluidPureAFT and FluidPureBayer).
+    Private Enum FluidTypeEnum
+        fluidTypeStandard = 1
+        fluidTypeBayer = 4
+    End Enum
 #End Region
 
 #Region " "

@@ -101,7 +101,7 @@ NextGroupForMaxMinGoals:
             Next GroupIndex
             If NumValidGroupMaxMinGoals > 1 Then
                 'AFTER BUILDING OPTIONS, IF LARGER THEN ZERO, SORT FOR DISPLAY
-                Sort_String_Array_With_LongData(GroupsSortedValidMaxMinGoals, GroupSortedMaxMinGoalTypes, NumValidGroupMaxMinGoals)
+                Sort_String_Array_With_IntegerData(GroupsSortedValidMaxMinGoals, GroupSortedMaxMinGoalTypes, NumValidGroupMaxMinGoals)
             End If
 
             'Set up sorted data for SUM goals

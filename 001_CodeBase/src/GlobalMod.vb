@@ -515,4 +515,17 @@ Partial Module GlobalMod
         ModelNoVariation = viscModelConsts.viscNewtonian
     End Enum
 
+    ' The kinds of project fluid (CFluid.FluidType): the fluids of the fluid database (the
+    ' program's own or the user's, 1, and the Bayer fluids, 4) and the Chempak fluids, pure (2)
+    ' and mixtures (3), which the Chempak checks take as its liquid and gas codes.
+    Public Enum FluidTypeEnum
+        fluidTypeStandard = 1
+        CustomFluid = 1
+        FluidTypeArrowSingle = 1
+        FLTypeLiq = 2
+        FluidTypeChempakMixture = 3
+        FLTypeGas = 3
+        fluidTypeBayer = 4
+    End Enum
+
 End Module

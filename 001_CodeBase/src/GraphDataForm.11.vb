@@ -40,7 +40,7 @@ Partial Friend Class GraphDataForm
             If newlist.ContainsKey(lst.Items(idx).value) = False Then oldkeys.Add(lst.Items(idx).value)
         Next
         For Each key As Integer In oldkeys
-            lst.RENVEVIADeleteItem(key)
+            lst.AFTDeleteItem(key)
         Next
         lst.BindEnd()
         'clear all checks

@@ -426,7 +426,7 @@ Partial Module IOFILES
             If SystemData.NumberOfProjectFluids > 0 Then
 
                 For i = 1 To SystemData.NumberOfProjectFluids
-                    If Not SystemData.ProjectFluid(i).FluidType = eFluidType.Liquid Then Continue For
+                    If Not SystemData.ProjectFluid(i).FluidType = FluidTypeEnum.FLTypeLiq Then Continue For
 
 
                     Name = RemoveFluidComma(SystemData.ProjectFluid(i).FluidName)

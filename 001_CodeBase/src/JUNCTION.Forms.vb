@@ -128,4 +128,77 @@ Partial Module JUNCTION
         End With
     End Sub
 
+    ' How much of a junction CJctCommon.CopyMeFrom copies (its CopyLevel): all of it.
+    Public Enum copyObjectEnum
+        jctall = 0
+    End Enum
+
+    ''' <summary>
+    ''' Shows on the window the base area the junction's losses refer to: the upstream pipe's
+    ''' reduced area times the ratio the window's base area choice gives (BaseAreaRatioSpecWindow),
+    ''' in square feet; empty when no pipe is connected upstream.
+    ''' </summary>
+    Public Sub SetBaseAreaOnSpecWindow(ByRef CurrentForm As iCommonJunctionForm)
+        Dim UpPipeIndex As Integer
+        Dim BaseArea As Single
+
+        If EXE_Mode Then On Error Resume Next
+
+        UpPipeIndex = PipeIndexFromTag(System.Math.Abs(CurrentForm.cFormJCTObj.PipeNumber(1)))
+        If UpPipeIndex <= 0 Then
+            CurrentForm.cTXT_BaseArea.Text = ""
+            Exit Sub
+        End If
+        BaseArea = BaseAreaRatioSpecWindow(CurrentForm, Nothing, 0) * PipeObj(UpPipeIndex).Area(diaChangeEnum.diaInputReduced)
+        CurrentForm.cTXT_BaseArea.Text = ToSTR(BaseArea) & " feet2"
+    End Sub
+
+    ''' <summary>
+    ''' Shows the numbers of the pipes connected upstream (the window's LBL_ConnectedPipe_Upstream)
+    ''' and downstream of the junction, "None" (and the label disabled) where there is none.
+    ''' ShowAbsolute shows the numbers without the sign that marks a pipe's direction.
+    ''' </summary>
+    Public Sub SetPipeLabels(ByRef CurrentForm As iCommonJunctionForm, ByVal ShowAbsolute As Boolean)
+        Dim Jct As CJctCommon = CurrentForm.cFormJCTObj
+        Dim Window As Control = TryCast(CurrentForm, Control)
+
+        If Window IsNot Nothing Then
+            Dim Found() As Control = Window.Controls.Find("LBL_ConnectedPipe_Upstream", True)
+            If Found.Length > 0 Then SetPipeLabel(Found(0), Jct.PipeNumber(1), ShowAbsolute)
+        End If
+        SetPipeLabel(CurrentForm.cLBL_ConnectedPipe_Downstream, Jct.PipeNumber(2), ShowAbsolute)
+    End Sub
+
+    Private Sub SetPipeLabel(ByVal PipeLabel As Control, ByVal PipeNumber As Integer, ByVal ShowAbsolute As Boolean)
+        If PipeLabel Is Nothing Then Exit Sub
+        If PipeNumber = 0 Then
+            PipeLabel.Text = "None"
+            PipeLabel.Enabled = False
+        Else
+            If ShowAbsolute Then PipeNumber = System.Math.Abs(PipeNumber)
+            PipeLabel.Text = ToSTR(PipeNumber)
+            PipeLabel.Enabled = True
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Fills a window's base area list with the base areas a junction's losses can refer to
+    ''' (BaseAreaTypeEnum) and selects the one of value SelectValue; with KeepSelection an entry
+    ''' already selected before the list is refilled stays selected.
+    ''' </summary>
+    Public Sub LoadUserBaseAreaTypes(ByVal Combo As AFTComboBox, ByVal SelectValue As Integer, ByVal KeepSelection As Boolean)
+        If KeepSelection And Combo.SelectedIndex >= 0 Then SelectValue = Combo.AFTListSelectedValue()
+        With Combo
+            .BindStart()
+            .AFTListAdd("Upstream Pipe Area", BaseAreaTypeEnum.baseareaUpstream)
+            .AFTListAdd("Upstream Pipe Area Reduced", BaseAreaTypeEnum.baseareaUpstreamReduced)
+            .AFTListAdd("Downstream Pipe Area", BaseAreaTypeEnum.baseareaDownstream)
+            .AFTListAdd("Downstream Pipe Area Reduced", BaseAreaTypeEnum.baseareaDownstreamReduced)
+            .AFTListAdd("User Specified Area", BaseAreaTypeEnum.baseareaUserArea)
+            .AFTListAdd("User Specified Diameter", BaseAreaTypeEnum.baseareaUserDiameter)
+            .BindEnd()
+            .SelectedIndex = .AFTListGetIndex(SelectValue)
+        End With
+    End Sub
+
 End Module

@@ -205,8 +205,8 @@ Partial Public Class MDI_Form
         WorkspaceLayers = New Workspace_Layers_UC
 
         ' The side panel pages hold the scenario manager, the properties, the graph control (graph
-        ' list, graph parameters and quick formatting) and the renumbering; the bottom pages the
-        ' overview and the checklist.
+        ' list, graph parameters and quick formatting), the renumbering and the workspace layers; the
+        ' bottom pages the overview and the checklist.
         With FORMMDIControls
             HostForm(ScenarioMgrControl1, .tbScenario)
             HostForm(WrkspaceObjProps1, .tbProperties)
@@ -214,6 +214,7 @@ Partial Public Class MDI_Form
             HostForm(FORMGraphData, .MdiControlsGraph1.Dockpanel2)
             HostForm(FORMGraphFormatting, .MdiControlsGraph1.dockpanel3)
             HostForm(Renumberer, .tbRenumber)
+            HostControl(WorkspaceLayers, .tbLayers)
             HostForm(FormOverview, .tbOverview)
             HostForm(FormChecklist, .GroupControl1)
         End With
@@ -276,6 +277,12 @@ Partial Public Class MDI_Form
     ''' <summary>
     ''' Puts a form into a container as a borderless child filling it.
     ''' </summary>
+    ' A user control filling a page of the side panel.
+    Private Sub HostControl(ByVal ctl As Control, ByVal Container As Control)
+        ctl.Dock = DockStyle.Fill
+        Container.Controls.Add(ctl)
+    End Sub
+
     Private Sub HostForm(ByVal frm As Form, ByVal Container As Control)
         frm.TopLevel = False
         frm.FormBorderStyle = FormBorderStyle.None

@@ -46,6 +46,8 @@ Partial Class MDIControls
         Me.tbScenario = New DevExpress.XtraTab.XtraTabPage
         Me.tbProperties = New DevExpress.XtraTab.XtraTabPage
         Me.tbGraphList = New DevExpress.XtraTab.XtraTabPage
+        Me.tbTransientObject = New DevExpress.XtraTab.XtraTabPage
+        Me.tbLayers = New DevExpress.XtraTab.XtraTabPage
         Me.tbRenumber = New DevExpress.XtraTab.XtraTabPage
         Me.tabBottom = New DevExpress.XtraTab.XtraTabControl
         Me.tbOverview = New DevExpress.XtraTab.XtraTabPage
@@ -209,7 +211,7 @@ Partial Class MDIControls
         Me.tabTop.SelectedTabPage = Me.tbScenario
         Me.tabTop.Size = New System.Drawing.Size(508, 430)
         Me.tabTop.TabIndex = 29
-        Me.tabTop.TabPages.AddRange(New DevExpress.XtraTab.XtraTabPage() {Me.tbScenario, Me.tbProperties, Me.tbGraphList, Me.tbRenumber})
+        Me.tabTop.TabPages.AddRange(New DevExpress.XtraTab.XtraTabPage() {Me.tbScenario, Me.tbProperties, Me.tbGraphList, Me.tbTransientObject, Me.tbRenumber, Me.tbLayers})
         '
         'tbScenario
         '
@@ -241,6 +243,20 @@ Partial Class MDIControls
         Me.tbRenumber.Name = "tbRenumber"
         Me.tbRenumber.Size = New System.Drawing.Size(502, 399)
         Me.tbRenumber.Text = "Renumber"
+        '
+        'tbTransientObject
+        '
+        Me.tbTransientObject.Name = "tbTransientObject"
+        Me.tbTransientObject.PageVisible = False
+        Me.tbTransientObject.Size = New System.Drawing.Size(502, 399)
+        Me.tbTransientObject.Text = "Transient Visualizations"
+        '
+        'tbLayers
+        '
+        Me.tbLayers.ImagePadding = New System.Windows.Forms.Padding(0, 0, 4, 0)
+        Me.tbLayers.Name = "tbLayers"
+        Me.tbLayers.Size = New System.Drawing.Size(502, 399)
+        Me.tbLayers.Text = "Workspace Layers"
         '
         'tabBottom
         '
@@ -399,6 +415,8 @@ Partial Class MDIControls
     Friend WithEvents tbScenario As DevExpress.XtraTab.XtraTabPage
     Friend WithEvents tbProperties As DevExpress.XtraTab.XtraTabPage
     Friend WithEvents tbGraphList As DevExpress.XtraTab.XtraTabPage
+    Friend WithEvents tbTransientObject As DevExpress.XtraTab.XtraTabPage
+    Friend WithEvents tbLayers As DevExpress.XtraTab.XtraTabPage
     Friend WithEvents tbRenumber As DevExpress.XtraTab.XtraTabPage
     Friend WithEvents RibbonLabel1 As C1.Win.C1Ribbon.RibbonLabel
     Friend WithEvents tabBottom As DevExpress.XtraTab.XtraTabControl

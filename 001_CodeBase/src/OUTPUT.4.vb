@@ -1019,6 +1019,50 @@ Partial Module OUTPUT
     Public Const INITSOLV2 As Integer = 3
 
     ''' <summary>
+    ''' The texts and values of a pipe's heat transfer results diagram (ResultsDiagramForm). The
+    ''' region slots are 0 bulk fluid, 1 inner wall, 2 outer wall and 3 to 5 the insulation
+    ''' layers; ParamName holds each region's inlet temperature and ValueText its outlet one, as
+    ''' numbers in TempUnits (the preferred temperature units). The steady results give the fluid,
+    ''' inner wall and outer surface temperatures, so no insulation region is drawn (NumRegions 0)
+    ''' and slots 3 to 5 stay empty. AmbientTempText is the ambient temperature, and
+    ''' ResultsDiagValues(1 To NumPipeParams) the values of PipeParams in ParamDispUnitsLabel units.
+    ''' </summary>
+    Public Sub GetPipeHTResultStrings(ByVal PipeIndex As Integer, ByRef NumRegions As Integer, ByRef ParamName() As String, ByRef ValueText() As String,
+                                      ByRef AmbientTempText As String, ByRef TempUnits As String, ByVal NumPipeParams As Integer, ByVal PipeParams() As Integer,
+                                      ByVal ParamDispUnitsLabel() As String, ByRef ResultsDiagValues() As Double)
+        Dim i As Integer
+
+        TempUnits = ParameterData.PreferredUnits(TEMPERATURE_UNITS)
+        NumRegions = 0
+        For i = 0 To UBound(ParamName)
+            ParamName(i) = ""
+            If i <= UBound(ValueText) Then ValueText(i) = ""
+        Next i
+
+        ParamName(0) = ToSTR(CSng(PipeResultValue(PipeIndex, PipeOutputParameters.OUT_PIPE_T_IN, TempUnits)))
+        ValueText(0) = ToSTR(CSng(PipeResultValue(PipeIndex, PipeOutputParameters.OUT_PIPE_T_OUT, TempUnits)))
+        ParamName(1) = ToSTR(CSng(PipeResultValue(PipeIndex, PipeOutputParameters.OUT_PIPE_TWALL_IN, TempUnits)))
+        ValueText(1) = ToSTR(CSng(PipeResultValue(PipeIndex, PipeOutputParameters.OUT_PIPE_TWALL_OUT, TempUnits)))
+        ParamName(2) = ToSTR(CSng(PipeResultValue(PipeIndex, PipeOutputParameters.OUT_PIPE_TOUTERSURF_IN, TempUnits)))
+        ValueText(2) = ToSTR(CSng(PipeResultValue(PipeIndex, PipeOutputParameters.OUT_PIPE_TOUTERSURF_OUT, TempUnits)))
+        AmbientTempText = ToSTR(CSng(PipeResultValue(PipeIndex, PipeOutputParameters.OUT_PIPE_TAMB, TempUnits)))
+
+        For i = 1 To NumPipeParams
+            ResultsDiagValues(i) = PipeResultValue(PipeIndex, PipeParams(i), ParamDispUnitsLabel(i))
+        Next i
+    End Sub
+
+    ''' <summary>
+    ''' One pipe's value of pipe result ParamID in Units.
+    ''' </summary>
+    Private Function PipeResultValue(ByVal PipeIndex As Integer, ByVal ParamID As Integer, ByVal Units As String) As Double
+        Dim Values() As Double = Nothing
+        GetPipeOutputVars(Values, ParamID, Units)
+        If Values Is Nothing OrElse PipeIndex < 0 OrElse PipeIndex > UBound(Values) Then Return 0
+        Return Values(PipeIndex)
+    End Function
+
+    ''' <summary>
     ''' The rows of a summary grid: NumRows and, in RowIndex(1 To NumRows), the junction index of
     ''' each row, in junction order. This version keeps the current scenario's results only, so the
     ''' rows are that scenario's junctions of the grid's kind (pumps, valves as the transient file

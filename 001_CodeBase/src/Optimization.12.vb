@@ -304,7 +304,7 @@ Partial Module Optimization
                                             If JctObj(iObj).JControlValve.ControlType = ValveControlTypeEnum.ValCtrlFlowKC Then
                                                 DesignVariableValue(NumDesignVariables) = JctObj(iObj).JControlValve.FlowControlSolver
                                             Else
-                                                DesignVariableValue(NumDesignVariables) = JctObj(iObj).JControlValve(diaChangeEnum.diaSolver)
+                                                DesignVariableValue(NumDesignVariables) = JctObj(iObj).JControlValve.FlowControlVolFlow(diaChangeEnum.diaSolver)
                                             End If
                                         Else
                                             DesignVariableValue(NumDesignVariables) = JctObj(iObj).JControlValve.PressureControlSolver
@@ -343,7 +343,7 @@ Partial Module Optimization
                             With JctObj(iObj).JHeatExch
                                 Select Case GSCManager.VariableObj(i).ParameterType
                                     Case 0 'K
-                                        DesignVariableValue(NumDesignVariables) = JctObj(iObj).JHeatExch(diaChangeEnum.diaSolver)
+                                        DesignVariableValue(NumDesignVariables) = JctObj(iObj).JHeatExch.LossValue(diaChangeEnum.diaSolver)
                                         If DesignVariableLowerBound(NumDesignVariables) < 0 Then DesignVariableLowerBound(NumDesignVariables) = 0
                                     Case 1 'heat rate
                                         DesignVariableValue(NumDesignVariables) = JctObj(iObj).JHeatExch.HeatRateSolver

@@ -47,8 +47,8 @@ Partial Module Optimization
         'Loop through all databases to check if they have an energy cost info. If not,
         'Convert variable rates to ResetEnergyCostValue.
         For PipeDBIdx = NumStaticDatabases + 1 To NumDatabases
-            If DatabaseObj(PipeDBIdx).DBCategory = DataBaseModule.DBCategoryEnum.DBCatPipe Then
-                If DatabaseObj(PipeDBIdx).DBField(DBEnergyCostSource) = DBFieldEntered Then
+            If DatabaseObj(PipeDBIdx).DBCategory = CDatabaseObject.dbcategoryEnum.dbcategoryCost Then
+                If DatabaseObj(PipeDBIdx).DBField(CDatabaseObject.dbFieldTypes.dbFieldEnergyCosts) = CDatabaseObject.dbFieldStatusEnum.dbFieldConnected Then
                     If CostSettings.EnergyCostSource = 0 Then
                         FID = FreeFile()
                         Err.Clear()
@@ -58,7 +58,7 @@ Partial Module Optimization
                             ' empty, or the value or per-unit entry is missing. If any of these
                             ' happens, the global settings are left unchanged.
                             IDX = 0 'Initialize the file error counter
-                            SaveSectHeader = DatabaseObj(PipeDBIdx).GetDBSectionHeader(DBEnergyCostSource, False)
+                            SaveSectHeader = DatabaseObj(PipeDBIdx).GetDBSectionHeader(CDatabaseObject.dbFieldTypes.dbFieldEnergyCosts, False)
                             LoadHeadingData(FID, SaveSectHeader, N, False, False)
                             If N > 0 Then
                                 GetInputLine("EnergyCostValue", J, SaveSectHeader, CRDFileName)
@@ -87,7 +87,7 @@ Partial Module Optimization
                         End If
                     End If
                     'No need to check again
-                    DatabaseObj(PipeDBIdx).DBField(DBEnergyCostSource) = DBFieldNotEntered
+                    DatabaseObj(PipeDBIdx).DBField(CDatabaseObject.dbFieldTypes.dbFieldEnergyCosts) = CDatabaseObject.dbFieldStatusEnum.dbFieldNotConnected
                 End If
             End If
         Next PipeDBIdx

@@ -102,6 +102,26 @@ Partial Module Optimization
             ' current values.
             CommonSizeGroupType = OtherOptInfo.CommonSizeGroupType
         End Sub
+
+        ''' <summary>
+        ''' True when the other record holds the same values in the fields CopyMeFrom copies.
+        ''' </summary>
+        Public Function IsEquivalentTo(ByVal OtherOptInfo As OptimizationInfo) As Boolean
+            If GeneralStrategy <> OtherOptInfo.GeneralStrategy Or OptimizeLevel <> OtherOptInfo.OptimizeLevel Or Method <> OtherOptInfo.Method Or MinMaxFlag <> OtherOptInfo.MinMaxFlag Then Return False
+            If ObjectiveCategory <> OtherOptInfo.ObjectiveCategory Or NumObjectiveCostTypes <> OtherOptInfo.NumObjectiveCostTypes Or CostSettingType <> OtherOptInfo.CostSettingType Then Return False
+            If DependentDesignCase <> OtherOptInfo.DependentDesignCase Or DerivativeMethod <> OtherOptInfo.DerivativeMethod Or CommonSizeGroupType <> OtherOptInfo.CommonSizeGroupType Then Return False
+            If NumDOTCtrlData <> OtherOptInfo.NumDOTCtrlData Or NumGACtrlData <> OtherOptInfo.NumGACtrlData Then Return False
+            For i As Integer = 1 To NumObjectiveCostTypes
+                If ObjectiveCostType(i) <> OtherOptInfo.ObjectiveCostType(i) Then Return False
+            Next
+            For i As Integer = 0 To NumDOTCtrlData
+                If Not DOTCtrlData(i).Equals(OtherOptInfo.DOTCtrlData(i)) Then Return False
+            Next
+            For i As Integer = 0 To NumGACtrlData
+                If Not GACtrlData(i).Equals(OtherOptInfo.GACtrlData(i)) Then Return False
+            Next
+            Return True
+        End Function
     End Structure
 
     Public Structure CVListData
@@ -218,6 +238,14 @@ Partial Module Optimization
         ''' rather than adding one. A new item needs this raised to match.
         ''' </summary>
         DOTCtrlMax = 27
+    End Enum
+
+    ''' <summary>
+    ''' Control items read by name outside DOTCtrlEnum. JLIUTESTINGCONTROLS is a testing switch in
+    ''' the first slot past the defined items; no control data fills it, so it stays 0 (off).
+    ''' </summary>
+    Public Enum DOTCtrl_ItemIndex
+        JLIUTESTINGCONTROLS = DOTCtrlEnum.DOTCtrlMax + 1
     End Enum
 
     Public Enum GACtrlEnum

@@ -297,6 +297,22 @@ Partial Module Optimization
     End Enum
 
     ''' <summary>
+    ''' The junction outputs a group sum goal adds up, as GetJctOutputVars numbers them
+    ''' (JctOutputParameters): the flow and the heat rate.
+    ''' </summary>
+    Public Enum JctOutputParamEnum
+        jctFlowOrPRRate = JctOutputParameters.OUT_JCT_VOL_FLOW
+        jctQHexLoss = JctOutputParameters.OUT_JCT_HEAT_RATE
+    End Enum
+
+    ''' <summary>
+    ''' The accumulated flow a group sum goal adds up over tanks, as GetJctOutputVars numbers it.
+    ''' </summary>
+    Public Enum TankOutputParamEnum
+        tankAccumFlowOrPRRate = JctOutputParameters.OUT_JCT_VOL_FLOW_ACC
+    End Enum
+
+    ''' <summary>
     ''' Group sum goals: the quantity added over the pipes and junctions of a group.
     ''' </summary>
     Public Enum GroupSumGoalTypeEnum
@@ -305,6 +321,142 @@ Partial Module Optimization
         GroupSumGoal_Power = 2
         GroupSumGoal_AccumQuantity = 3
     End Enum
+
+    ''' <summary>
+    ''' Brings the solver pipe sizes that hang on the design variables up to date after an object's
+    ''' variable changed. For a pipe (ObjectIsPipe) that is sized by design variables, its solver
+    ''' diameter (or duct width and height) takes the variables' values; with UpdateLinkedPipes,
+    ''' every pipe linked to a design-variable pipe takes that pipe's solver size, as
+    ''' UpdateDesignVariables does after a sizing step.
+    ''' </summary>
+    Public Sub UpdateSolverDataAffectedByDesignVariables(ByVal ObjectIndex As Integer, ByVal ObjectIsPipe As Boolean, ByVal UpdateLinkedPipes As Boolean)
+        Dim I, K As Integer
+
+        If ObjectIsPipe And NumDesignVariables > 0 And DesignVariablePointer IsNot Nothing Then
+            For I = 1 To Math.Min(NumDesignVariables, UBound(DesignVariablePointer))
+                If Math.Abs(DesignVariablePointer(I)) = ObjectIndex Then
+                    If PipeObj(ObjectIndex).Geometry <> 4 Then
+                        PipeObj(ObjectIndex).IDFeetSet(DesignVariableValue(I), GlobalMod.diaChangeEnum.diaSolver)
+                    ElseIf DesignVariablePointer(I) > 0 Then
+                        PipeObj(ObjectIndex).DuctWidthFeetSet(DesignVariableValue(I), GlobalMod.diaChangeEnum.diaSolver)
+                    Else
+                        PipeObj(ObjectIndex).DuctHeightFeetSet(DesignVariableValue(I), GlobalMod.diaChangeEnum.diaSolver)
+                    End If
+                End If
+            Next I
+        End If
+
+        If UpdateLinkedPipes And LinkedPipePointer IsNot Nothing Then
+            For K = 1 To Math.Min(MaxPipeIndex, UBound(LinkedPipePointer))
+                If LinkedPipePointer(K) > 0 Then
+                    I = LinkedPipePointer(K)
+                    If PipeObj(K).Geometry <> 4 Then
+                        PipeObj(K).IDFeetSet(PipeObj(I).IDFeet(GlobalMod.diaChangeEnum.diaSolver), GlobalMod.diaChangeEnum.diaSolver)
+                    Else
+                        PipeObj(K).DuctWidthFeetSet(PipeObj(I).DuctWidthFeet(GlobalMod.diaChangeEnum.diaSolver), GlobalMod.diaChangeEnum.diaSolver)
+                        PipeObj(K).DuctHeightFeetSet(PipeObj(I).DuctHeightFeet(GlobalMod.diaChangeEnum.diaSolver), GlobalMod.diaChangeEnum.diaSolver)
+                    End If
+                End If
+            Next K
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' The rows of the pipe design requirement output grid (DispPipeConstraintOutput): row n's
+    ''' pipe, its number and its text, for the current scenario.
+    ''' </summary>
+    Friend MSOptPipeOutput As New CMSOutput
+
+    ''' <summary>
+    ''' Lists the sizing constraints: one for each parameter of each design requirement set that a
+    ''' pipe or junction uses (pumps take theirs from PumpConstraints, control valves from
+    ''' CVConstraints, other junctions from JctConstraints). A closed pipe or junction keeps only
+    ''' the parameters valid when closed. Constraint n records its object index, object type, set
+    ''' and parameter, constraint type, input value and units; NumConstraints is the count, and
+    ''' ConstraintValue and ContinuousConstraintValue get one slot per constraint (slot 0 unused).
+    ''' </summary>
+    Public Sub SetupConstraints()
+        Dim p, j, k, c, n As Integer
+
+        NumConstraints = 0
+        ReDim ConstraintPointer(0)
+        ReDim ConstraintPointerObjType(0)
+        ReDim ConstraintPointerObjSetNum(0)
+        ReDim ConstraintPointerObjSetParam(0)
+        ReDim ConstraintType(0)
+        ReDim ConstraintInputValues(0)
+        ReDim ConstraintInputUserUnits(0)
+
+        For p = 1 To MaxPipeIndex
+            With PipeObj(p)
+                For k = 1 To .NumConstraints
+                    c = PipeConstraints.GetConstraintSetIndex(.ConstraintName(k))
+                    If c > 0 Then AddConstraintsOfSet(PipeConstraints, c, p, COMPDATA.objtypesEnum.objtypePipe, .SpecialCondition = 1)
+                Next k
+            End With
+        Next p
+
+        For j = 1 To MaxJctIndex
+            With JctObj(j)
+                If .SpecificJunctionType.JctHasConstraints Then
+                    Dim Manager As CConstraintManager
+                    Select Case .JctType
+                        Case JunctionTypeEnum.PUMP : Manager = PumpConstraints
+                        Case JunctionTypeEnum.CONTROL_VALVE : Manager = CVConstraints
+                        Case Else : Manager = JctConstraints
+                    End Select
+                    For k = 1 To .SpecificJunctionType.NumConstraints
+                        c = Manager.GetConstraintSetIndex(.SpecificJunctionType.ConstraintName(k))
+                        If c > 0 Then AddConstraintsOfSet(Manager, c, j, COMPDATA.objtypesEnum.objtypeJct, Len(.JctClosedBy) > 0)
+                    Next k
+                End If
+            End With
+        Next j
+
+        n = NumConstraints
+        ReDim ConstraintValue(n)
+        ReDim ContinuousConstraintValue(n)
+    End Sub
+
+    Private Sub AddConstraintsOfSet(ByVal Manager As CConstraintManager, ByVal SetIndex As Integer, ByVal ObjIndex As Integer, ByVal ObjType As COMPDATA.objtypesEnum, ByVal IsClosed As Boolean)
+        Dim k, n As Integer
+        With Manager.ConstraintSet(SetIndex)
+            For k = 1 To .NumConstraintParams
+                If IsClosed And Not Manager.ConstraintValidClosed(.ConstraintIndex(k)) Then Continue For
+                NumConstraints += 1
+                n = NumConstraints
+                ReDim Preserve ConstraintPointer(n)
+                ReDim Preserve ConstraintPointerObjType(n)
+                ReDim Preserve ConstraintPointerObjSetNum(n)
+                ReDim Preserve ConstraintPointerObjSetParam(n)
+                ReDim Preserve ConstraintType(n)
+                ReDim Preserve ConstraintInputValues(n)
+                ReDim Preserve ConstraintInputUserUnits(n)
+                ConstraintPointer(n) = ObjIndex
+                ConstraintPointerObjType(n) = ObjType
+                ConstraintPointerObjSetNum(n) = SetIndex
+                ConstraintPointerObjSetParam(n) = k
+                ConstraintType(n) = Manager.ConstraintType(.ConstraintIndex(k))
+                ConstraintInputValues(n) = GetConstraintInputValue(ConstraintType(n), .ConstraintValue(k), .ConstraintUnits(k))
+                ConstraintInputUserUnits(n) = .ConstraintUnits(k)
+            Next k
+        End With
+    End Sub
+
+    ''' <summary>
+    ''' The Goal Seek and Control list of the model data window: the variables and goals, how many
+    ''' of each are applied, and whether they pass their checks (the mark the main menu shows).
+    ''' </summary>
+    Public Sub FillMDGSC()
+        Dim ErrString As String = ""
+        If FORMInput Is Nothing Then Exit Sub
+        With FORMInput.LST_GeneralGSC
+            .Items.Clear()
+            .Items.Add("GSC Variables" & vbTab & ToSTR(GSCManager.NumVariables) & " (" & ToSTR(GSCManager.NumAppliedVariables(True)) & " applied)")
+            .Items.Add("GSC Goals" & vbTab & ToSTR(GSCManager.NumGoals) & " (" & ToSTR(GSCManager.NumAppliedGoals(True)) & " applied)")
+            .Items.Add("GSC Status" & vbTab & If(GSCManager.CheckVariablesAndGoals(ErrString), "Complete", "Incomplete"))
+        End With
+    End Sub
 
     ''' <summary>
     ''' True while the main window calculates full costs (not only pump energy, not none).

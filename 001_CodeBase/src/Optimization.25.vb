@@ -206,16 +206,25 @@ Partial Module Optimization
         manningFrictionType = 5
     End Enum
 
+    ''' <summary>
+    ''' Roughness models of a pipe (RoughnessType) as GlobalMod.optPipeRoughMethodEnum numbers
+    ''' them: three that vary the roughness (eps), two that vary the design factor (as
+    ''' UpdateDesignVariables applies them).
+    ''' </summary>
     Public Enum PipeRoughnessTypeEnum
-        pipeRoughColebrookWhite = 0
-        pipeRoughHollandConstant = 1
-        pipeRoughMooy2 = 2
-        pipeRoughParastaticHRM = 3
-        pipeRoughPartlyTurbHRM = 4
+        pipeRoughMooy2 = GlobalMod.optPipeRoughMethodEnum.optLiquid_eps
+        pipeRoughParastaticHRM = GlobalMod.optPipeRoughMethodEnum.optGas_eps
+        pipeRoughPartlyTurbHRM = GlobalMod.optPipeRoughMethodEnum.optAGA_eps
+        pipeRoughHollandConstant = GlobalMod.optPipeRoughMethodEnum.optLiquid_DesignF
+        pipeRoughColebrookWhite = GlobalMod.optPipeRoughMethodEnum.optGas_DesignF
     End Enum
 
+    ''' <summary>
+    ''' The heat transfer models (HeatTransferModel) with an insulation layer 3 whose thickness a
+    ''' goal seek variable may vary: 2 and 5, as UpdateDesignVariables tests them.
+    ''' </summary>
     Public Enum HeatTransfer
-        U_A_Model = 1
+        U_A_Model = 5
         Specified_UA_Model = 2
     End Enum
 

@@ -121,56 +121,6 @@ Partial Module Optimization
     '-----------------------------------------------------------------------------
     ' DOC.DLL Declarations
     '-----------------------------------------------------------------------------
-    Private Declare Sub DOC Lib "DOCDiscr.dll" Alias "_DOC@192" _
-    (ByRef IGOTO As Integer, _
-    ByRef IPRINT As Integer, _
-    ByRef X As Double, _
-    ByRef XZRO As Double, _
-    ByRef XL As Double, _
-    ByRef XU As Double, _
-    ByRef NDV As Integer, _
-    ByRef NCON As Integer, _
-    ByRef FZRO As Double, _
-    ByRef GZRO As Double, _
-    ByRef IDISCR As Integer, _
-    ByRef DISCRT As Double, _
-    ByRef XBND As Double, _
-    ByRef NRXBND As Integer, _
-    ByRef NCXBND As Integer, _
-    ByRef BX As Double, _
-    ByRef IBX As Integer, _
-    ByRef BXL As Double, _
-    ByRef BXU As Double, _
-    ByRef XBST As Double, _
-    ByRef WK As Double, _
-    ByRef NRWK As Integer, _
-    ByRef IWK As Integer, _
-    ByRef NRIWK As Integer, _
-    ByRef G As Double, _
-    ByRef RPRM As Double, _
-    ByRef IPRM As Integer, _
-    ByRef Obj As Double, _
-    ByRef NDVT As Integer, _
-    ByRef IFIL As Integer, _
-    ByRef IPRDOC As Integer, _
-    ByRef II As Integer, _
-    ByRef JJ As Integer, _
-    ByRef j As Integer, _
-    ByRef k As Integer, _
-    ByRef FBST As Double, _
-    ByRef CTSAV As Double, _
-    ByRef ICYC As Integer, _
-    ByRef NSEP As Integer, _
-    ByRef NOPT As Integer, _
-    ByRef FBST1 As Double, _
-    ByRef IFATHM As Integer, _
-    ByRef icount As Integer, _
-    ByRef NODES1 As Integer, _
-    ByRef NODEST As Integer, _
-    ByRef NODE1 As Integer, _
-    ByRef NODE2 As Integer, _
-    ByRef N1 As Integer _
-    )
 
     '-----------------------------------------------------------------------------
     ' End DOC.DLL Declarations
@@ -190,26 +140,6 @@ Partial Module Optimization
     '-----------------------------------------------------------------------------
     ' End VISUALDOC.DLL Declarations
     '-----------------------------------------------------------------------------
-    Private Declare Sub ALLDOT Lib "visualdoc.dll" Alias "_ALLDOT@76" _
-    (ByRef Info As Integer, _
-    ByRef Method1 As Integer, _
-    ByRef IPRINT As Integer, _
-    ByRef NDV As Integer, _
-    ByRef NCON As Integer, _
-    ByRef X As Double, _
-    ByRef XL As Double, _
-    ByRef XU As Double, _
-    ByRef Obj As Double, _
-    ByRef MinMax As Integer, _
-    ByRef G As Double, _
-    ByRef RPRM As Double, _
-    ByRef IPRM As Integer, _
-    ByRef WK As Double, _
-    ByRef NRWK As Integer, _
-    ByRef IWK As Integer, _
-    ByRef NRIWK As Integer, _
-    ByRef DISCRT As Double, _
-    ByRef IDISCR As Integer)
 
 
     '-----------------------------------------------------------------------------
@@ -217,45 +147,11 @@ Partial Module Optimization
     ' (These include declarations for discrete version)
     ' Data Storage Subroutines moved to Dll to avoid common block issues in CIVL
     '-----------------------------------------------------------------------------
-    Private Declare Sub DOT Lib "visualdoc.dll" Alias "_DOT@68" _
-    (ByRef Info As Integer, _
-    ByRef Method1 As Integer, _
-    ByRef IPRINT As Integer, _
-    ByRef NDV As Integer, _
-    ByRef NCON As Integer, _
-    ByRef X As Double, _
-    ByRef XL As Double, _
-    ByRef XU As Double, _
-    ByRef Obj As Double, _
-    ByRef MinMax As Integer, _
-    ByRef G As Double, _
-    ByRef RPRM As Double, _
-    ByRef IPRM As Integer, _
-    ByRef WK As Double, _
-    ByRef NRWK As Integer, _
-    ByRef IWK As Integer, _
-    ByRef NRIWK As Integer)
 
     '-----------------------------------------------------------------------------
     ' End VISUALDOC.DLL Declarations
     '-----------------------------------------------------------------------------
 
-    Private Declare Sub DOTSTR Lib "visualdoc.dll" Alias "_DOTSTR@60" _
-    (ByRef NDV As Integer, _
-    ByRef NCON As Integer, _
-    ByRef Method1 As Integer, _
-    ByRef NRWK As Integer, _
-    ByRef NRWKMN As Integer, _
-    ByRef NRWKD As Integer, _
-    ByRef NRWMX As Integer, _
-    ByRef NRIWK As Integer, _
-    ByRef NSTORE As Integer, _
-    ByRef NGMAX As Integer, _
-    ByRef XL As Double, _
-    ByRef XU As Double, _
-    ByRef MAXINT As Integer, _
-    ByRef IERR As Integer, _
-    ByRef JPENLT As Integer)
 
 
     '-----------------------------------------------------------------------------
@@ -263,26 +159,6 @@ Partial Module Optimization
     ' (These include declarations for discrete version)
     ' Data Storage Subroutines moved to Dll to avoid common block issues in CIVL
     '-----------------------------------------------------------------------------
-    Private Declare Sub DOT003 Lib "visualdoc.dll" Alias "_DOT003@76" _
-    (ByRef Info As Integer, _
-    ByRef NDV As Integer, _
-    ByRef Obj As Double, _
-    ByRef X As Double, _
-    ByRef XL As Double, _
-    ByRef XU As Double, _
-    ByRef NCG As Integer, _
-    ByRef IC As Integer, _
-    ByRef G As Double, _
-    ByRef GSAV As Double, _
-    ByRef FDCH As Double, _
-    ByRef FDCHM As Double, _
-    ByRef IGRAD As Integer, _
-    ByRef DF As Double, _
-    ByRef A1 As Double, _
-    ByRef XSAV As Double, _
-    ByRef NXFD As Integer, _
-    ByRef OBJS As Double, _
-    ByRef DX As Double)
 
     '-----------------------------------------------------------------------------
     ' End VISUALDOC.DLL Declarations
@@ -314,92 +190,15 @@ Partial Module Optimization
     ByRef varnIWK As Integer, _
     ByRef vardWK As Double)
 
-    Private Declare Sub RedirectDOTOut Lib "visualdoc.dll" Alias "_RedirectDOTOut@4" _
-    (ByRef mystring As String)
 
-    Private Declare Sub CloseDOTOut Lib "visualdoc.dll" Alias "_CloseDOTOut@0" _
-    ()
 
     '---------------------------------------------------------------------------------
     '  Begin OPT.dll Declarations
     '---------------------------------------------------------------------------------
-    Private Declare Sub OPTIM Lib "opt.dll" Alias "_OPTIM@44" _
-    (ByRef pnInfo As Integer, _
-    ByRef pnIntParam As Integer, _
-    ByRef pdDV As Double, _
-    ByRef pdLB As Double, _
-    ByRef pdUB As Double, _
-    ByRef pdCons As Double, _
-    ByRef pdRPRM As Double, _
-    ByRef pnIPRM As Integer, _
-    ByRef pdWork As Double, _
-    ByRef pnIWork As Integer, _
-    ByRef pdObj As Double)
 
-    Private Declare Sub ALLDOTC Lib "opt.dll" Alias "_ALLDOTC@76" _
-    (ByRef Info As Integer, _
-    ByRef Method1 As Integer, _
-    ByRef IPRINT As Integer, _
-    ByRef NDV As Integer, _
-    ByRef NCON As Integer, _
-    ByRef X As Double, _
-    ByRef XL As Double, _
-    ByRef XU As Double, _
-    ByRef Obj As Double, _
-    ByRef MinMax As Integer, _
-    ByRef G As Double, _
-    ByRef RPRM As Double, _
-    ByRef IPRM As Integer, _
-    ByRef WK As Double, _
-    ByRef NRWK As Integer, _
-    ByRef IWK As Integer, _
-    ByRef NRIWK As Integer, _
-    ByRef DISCRT As Double, _
-    ByRef IDISCR As Integer)
 
-    Private Declare Sub DOT003 Lib "opt.dll" Alias "_DOT003@80" _
-    (ByRef Info As Integer, _
-    ByRef Obj As Double, _
-    ByRef NDV As Integer, _
-    ByRef X As Double, _
-    ByRef XL As Double, _
-    ByRef XU As Double, _
-    ByRef NCG As Integer, _
-    ByRef IC As Integer, _
-    ByRef G As Double, _
-    ByRef GSAV As Double, _
-    ByRef FDCH As Double, _
-    ByRef FDCHM As Double, _
-    ByRef DF As Double, _
-    ByRef A1 As Double, _
-    ByRef XSAV As Double, _
-    ByRef NXFD As Integer, _
-    ByRef OBJS As Double, _
-    ByRef DX As Double, _
-    ByRef IGRAD As Integer, _
-    ByRef RPRM As Double)
 
-    Private Declare Sub DOT510 Lib "opt.dll" Alias "_DOT510@56" _
-    (ByRef NDV As Integer, _
-    ByRef NCON As Integer, _
-    ByRef Method1 As Integer, _
-    ByRef NRWK As Integer, _
-    ByRef NRWKMN As Integer, _
-    ByRef NRWKD As Integer, _
-    ByRef NRWMX As Integer, _
-    ByRef NRIWK As Integer, _
-    ByRef NSTORE As Integer, _
-    ByRef NGMAX As Integer, _
-    ByRef XL As Double, _
-    ByRef XU As Double, _
-    ByRef MAXINT As Integer, _
-    ByRef IERR As Integer)
 
-    Private Declare Sub vdocga Lib "VDOCGA.dll" Alias "_vdocga@36" (ByRef pnInfo As Integer, _
-    ByVal nDvar As Integer, ByVal NCON As Integer, _
-    ByRef pIPRM As Integer, ByRef pRPRM As Double, _
-    ByRef pDvarMax As Integer, ByRef pObj As Double, _
-    ByRef pCon As Double, ByRef pDesign As Integer)
 
 
     Public IPRMSaveContinuous(20) As Integer

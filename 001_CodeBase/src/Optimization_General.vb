@@ -258,6 +258,7 @@ Partial Module Optimization
 
 
         'Put each pipe number with constraint violated into string, includes ! for saved pipes
+        MSOptPipeOutput.ClearAll()
         For i = 1 To NumPipeRows
             ' Each row string starts as NumConstraintParams tabs. Once the pipe number is
             ' prepended, there is one tab-separated field per grid column. Text is later inserted
@@ -268,6 +269,7 @@ Partial Module Optimization
             NumPipesViolated(i) = PipeObj(RowNum).Number
             PipeNum(i) = Format(NumPipesViolated(i), "###0")
             If PipeObj(RowNum).SpecialCondition = 1 Then PipeNum(i) = Trim(WorkspacePref.ClosedPipeSymbol) & PipeNum(i)
+            MSOptPipeOutput.AddGridItem(RowNum, RowNum, PipeObj(RowNum).Number, ScenarioMgr.CurrentNumber, 0, PipeNum(i), objtypesEnum.objtypePipe)
         Next i
 
         'Set the constraint value for pipes

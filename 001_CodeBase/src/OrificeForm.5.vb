@@ -723,4 +723,26 @@ Restart:
         SizeGridGeneric(GRD_LossMultiplier, 10, 0, False, False)
 
     End Sub
+
+    ''' <summary>
+    ''' Sharp and round edged orifices take their K from the area ratios (Calculate_K), shown in
+    ''' the loss box under the constant K model; a zero K (undefined ratios) leaves the box empty.
+    ''' A user specified orifice keeps its typed loss, as do the other loss models.
+    ''' </summary>
+    Private Sub UpdateLossValue()
+        Dim K As Single
+
+        If EXE_Mode Then On Error Resume Next
+
+        If OPT_OrificeType_User.Checked Then Exit Sub
+        If Not OPT_Loss_KConstant.Checked Then Exit Sub
+
+        K = Calculate_K()
+        If K > 0 Then
+            TXT_Loss.Text = FormatStandard(K, True)
+        Else
+            TXT_Loss.Text = ""
+        End If
+
+    End Sub
 End Class

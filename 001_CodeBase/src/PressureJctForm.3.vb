@@ -664,4 +664,209 @@ Partial Friend Class PressureJctForm
 			PressureJctForm_KeyDown(Me, New System.Windows.Forms.KeyEventArgs(System.Windows.Forms.Keys.F2))
 		End If
 	End Sub
+	Private Sub TransferOptimizationData()
+		'Stores the sizing option from the form in the junction data (the options' Tags 0, 1 and 2
+		'store 0, 2 and 3, as Load_PressureJctData reads them back)
+		
+		If EXE_Mode Then On Error Resume Next
+		
+		With FormJctObj.JPresKnown
+			Select Case GetOption(FRM_Sizing, -1)
+				Case 0
+					.OptimizeFlag = 0
+				Case 1
+					.OptimizeFlag = 2
+				Case 2
+					.OptimizeFlag = 3
+			End Select
+		End With
+		
+	End Sub
+	
+	Private Sub TransferTransientData()
+		
+		Dim TransT As String
+		Dim tmp As CRawDataSet
+		Dim I As Integer
+		
+		If Not XTSEnabled Then Exit Sub
+		
+		With FormJctObj.JPresKnown
+			
+			For I = 0 To 1
+				' The table is cleared before the grid is read, so rows deleted from the grid
+				' don't survive in the junction.
+				.ClearAllTransientData(I, False)
+				
+				tmp = .TransientData(I)
+				Select Case I
+					Case 0
+						tmp.TransferDataFromGrid(GRD_TransientData_FirstTransient, 1, 1, 1, 0)
+						.RepeatTransient(I) = (CHK_RepeatTransient_FirstTransient.CheckState <> CheckState.Unchecked)
+					Case 1
+						tmp.TransferDataFromGrid(GRD_TransientData_SecondTransient, 1, 1, 1, 0)
+						.RepeatTransient(I) = (CHK_RepeatTransient_SecondTransient.CheckState <> CheckState.Unchecked)
+				End Select
+			Next I
+			
+			' Option indices, as Load_PressureJctData reads them back. AbsoluteTime also counts
+			' the events: 1 stores the first event only, 2 or more stores both.
+			.PctDependentValues = GetOption(FRM_TransientData, 0)
+			.AbsoluteTime = GetOption(FRM_Event, 0)
+			
+			If .PctDependentValues = 0 Then 'in pressures
+				If UnitsExist(.PressureUnits) Then
+					TransT = .PressureUnits
+				Else
+					TransT = CMB_PressureUnits.Text
+				End If
+				.TransientData(0).YUnits(1) = TransT
+				.TransientData(1).YUnits(1) = TransT
+			Else ' percent of steady state
+				.TransientData(0).YUnits(1) = "Percent"
+				.TransientData(1).YUnits(1) = "Percent"
+			End If
+			
+			For I = 0 To 1
+				If I = 0 Then
+					If .AbsoluteTime >= 1 Then
+						.EventParameter(I) = CMB_EventParameter_FirstEvent.AFTListSelectedValue
+						.EventOperator(I) = CMB_EventOperator_FirstEvent.AFTListSelectedValue
+						If Len(TXT_EventValue_FirstEvent.Text) > 0 Then
+							.EventValue(I) = CSingle(TXT_EventValue_FirstEvent.Text, False, False)
+							.EventValueUnits(I) = Trim(CMB_EventValueUnits_FirstEvent.Text)
+						Else
+							.EventValue(I) = 0.0#
+							.EventValueUnits(I) = "None"
+						End If
+						If CMB_EventFirstLocation_FirstEvent.SelectedIndex >= 0 Then .EventFirstLocation(I) = CMB_EventFirstLocation_FirstEvent.AFTListSelectedValue
+						If CMB_EventFirstObject_FirstEvent.SelectedIndex >= 0 Then .EventFirstObject(I) = CMB_EventFirstObject_FirstEvent.AFTListSelectedValue
+						If CMB_EventSecondLocation_FirstEvent.SelectedIndex >= 0 Then .EventSecondLocation(I) = CMB_EventSecondLocation_FirstEvent.AFTListSelectedValue
+						If CMB_EventSecondObject_FirstEvent.SelectedIndex >= 0 Then .EventSecondObject(I) = CMB_EventSecondObject_FirstEvent.AFTListSelectedValue
+					End If
+				Else
+					If .AbsoluteTime >= 2 Then
+						.EventParameter(I) = CMB_EventParameter_SecondEvent.AFTListSelectedValue
+						.EventOperator(I) = CMB_EventOperator_SecondEvent.AFTListSelectedValue
+						If Len(TXT_EventValue_SecondEvent.Text) > 0 Then
+							.EventValue(I) = CSingle(TXT_EventValue_SecondEvent.Text, False, False)
+							.EventValueUnits(I) = Trim(CMB_EventValueUnits_SecondEvent.Text)
+						Else
+							.EventValue(I) = 0.0#
+							.EventValueUnits(I) = "None"
+						End If
+						If CMB_EventFirstLocation_SecondEvent.SelectedIndex >= 0 Then .EventFirstLocation(I) = CMB_EventFirstLocation_SecondEvent.AFTListSelectedValue
+						If CMB_EventFirstObject_SecondEvent.SelectedIndex >= 0 Then .EventFirstObject(I) = CMB_EventFirstObject_SecondEvent.AFTListSelectedValue
+						If CMB_EventSecondLocation_SecondEvent.SelectedIndex >= 0 Then .EventSecondLocation(I) = CMB_EventSecondLocation_SecondEvent.AFTListSelectedValue
+						If CMB_EventSecondObject_SecondEvent.SelectedIndex >= 0 Then .EventSecondObject(I) = CMB_EventSecondObject_SecondEvent.AFTListSelectedValue
+					End If
+				End If
+			Next I
+			
+			'Check for transient consistency if not in the global editor
+			If mvarFormUsage <> specwinUsageEnum.specwinUsageGlobalEdit Then
+				If .TransientSpecialCondition > 0 Then
+					If .TransientData(0).NumDataPoints = 0 And .TransientData(1).NumDataPoints = 0 Then
+						.TransientSpecialCondition = 0
+					End If
+				End If
+			End If
+			
+		End With
+		
+	End Sub
+	
+	''' <summary>
+	''' Names on the pressure and temperature labels the kind of property the junction holds:
+	''' stagnation or static, as the Pressure Specification option is set.
+	''' </summary>
+	Private Sub SetStaticPropMessage()
+		If OPT_Stagnation_Static.Checked Then
+			LBL_Pressure.Text = "Static Pressu&re:"
+			LBL_Temperature.Text = "Static Temperat&ure:"
+		Else
+			LBL_Pressure.Text = "Stagnation Pressu&re:"
+			LBL_Temperature.Text = "Stagnation Temperat&ure:"
+		End If
+	End Sub
+	
+	Private Sub UpdateStatusList()
+		
+		If EXE_Mode Then On Error Resume Next
+		
+		' Controls are moved into the object first so the status list reflects unsaved edits.
+		Call Transfer_PressureJct_Data()
+		Call FormJctObj.ShowSpecWindowStatus(LST_Undefined)
+		
+	End Sub
+	
+	Private Sub BTN_Help_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Help.Click
+		' The help topics have no page of this window's own: the help file opens at its contents.
+		HelpSource.AFTHelp(HelpSource.HelpEnum.CurrentHelpID).OpenHelpFile()
+	End Sub
+	
+	Private Sub BTN_Jump_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Jump.Click
+		
+		Dim F As New FindFrm
+		Dim tempIndex As Integer
+		
+		If EXE_Mode Then On Error Resume Next
+		
+		' When the save fails, any pending jump target is dropped so it is not retried.
+		If Not UnloadJctData() Then
+			JumpToJctIndex = 0
+			JumpToPipeIndex = 0
+			Exit Sub
+		End If
+		
+		tempIndex = CurrentJctIndex
+		' A target set beforehand skips the find dialog.
+		If JumpToPipeIndex = 0 And JumpToJctIndex = 0 Then
+			Call F.ShowJump(Me)
+			F.ShowDialog(Me)
+		ElseIf JumpToPipeIndex > 0 Then
+			F.JumpToPipeIndex = JumpToPipeIndex
+			F.JumpToJctIndex = 0
+		ElseIf JumpToJctIndex > 0 Then
+			F.JumpToPipeIndex = 0
+			F.JumpToJctIndex = JumpToJctIndex
+		End If
+		
+		' UnloadJctData has already written the form into the junction, so Cancel is disabled and
+		' the form stays on the same junction.
+		If F.DialogResult = System.Windows.Forms.DialogResult.Cancel Or F.JumpToJctIndex = tempIndex Then
+			BTN_Cancel.Enabled = False
+			JumpToPipeIndex = 0
+			JumpToJctIndex = 0
+		ElseIf F.JumpToJctIndex > 0 Then
+			' A junction of the same type reloads into this form. Any other type closes it with
+			' OK, leaving JumpToJctIndex set.
+			If JctObj(F.JumpToJctIndex).JctType = JctObj(tempIndex).JctType Then
+				FormJctObj = New CJctCommon
+				FormJctObj.ThisIsATempObj = True
+				FormJctObj.InitializeJctType(JctObj(tempIndex).JctType)
+				CurrentJctIndex = F.JumpToJctIndex
+				FORMInput.JumpToJctIndex = CurrentJctIndex
+				Call SelectObjectGraphics(CurrentJctIndex, False)
+				Call New_JctLoad()
+				JumpToPipeIndex = 0 : JumpToJctIndex = 0
+			Else
+				JumpToJctIndex = F.JumpToJctIndex
+				JumpToPipeIndex = F.JumpToPipeIndex
+				FORMInput.JumpToJctIndex = JumpToJctIndex
+				Call SelectObjectGraphics(JumpToJctIndex, False)
+				Me.DialogResult = System.Windows.Forms.DialogResult.OK
+				Me.Close()
+			End If
+		Else
+			JumpToJctIndex = F.JumpToJctIndex
+			JumpToPipeIndex = F.JumpToPipeIndex
+			FORMInput.JumpToPipeIndex = JumpToPipeIndex
+			' A pipe is passed as a negative index.
+			Call SelectObjectGraphics(-JumpToPipeIndex, False)
+			Me.DialogResult = System.Windows.Forms.DialogResult.OK
+			Me.Close()
+		End If
+		
+	End Sub
 End Class

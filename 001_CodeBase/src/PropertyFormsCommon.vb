@@ -89,4 +89,64 @@ Module PropertyFormsCommon
 
     End Sub
 
+    ''' <summary>
+    ''' True when the grid holds data: a row from FirstRow on with text in the columns FirstCol to
+    ''' LastCol (-1: to the last column), in every one of them when AllColumns, else in any.
+    ''' </summary>
+    Public Function GridHasData(ByVal Grid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic, ByVal FirstRow As Integer, ByVal FirstCol As Integer, ByVal LastCol As Integer, ByVal AllColumns As Boolean) As Boolean
+        Dim Row As Integer
+        Dim Col As Integer
+        Dim Filled As Integer
+
+        If LastCol < 0 Then LastCol = Grid.Cols - 1
+        If LastCol < FirstCol Then Return False
+
+        For Row = FirstRow To Grid.Rows - 1
+            Filled = 0
+            For Col = FirstCol To LastCol
+                If Len(Trim(Grid.TextMatrix(Row, Col))) > 0 Then Filled = Filled + 1
+            Next Col
+            If AllColumns Then
+                If Filled = LastCol - FirstCol + 1 Then Return True
+            ElseIf Filled > 0 Then
+                Return True
+            End If
+        Next Row
+
+        Return False
+    End Function
+
+    ''' <summary>
+    ''' CheckParameterMagnitude for a value rather than a text box: the same minimum and maximum
+    ''' types (magnitudeValueTypeEnum: 0 the bound itself is allowed, 1 it is not, 2 no bound).
+    ''' OutOfRange comes back True when the value is not a number or breaks a bound; ShowMessage
+    ''' tells the user why (Units, when given, follows the bounds in the message).
+    ''' </summary>
+    Public Sub CheckParameterMagnitudeAsValue(ByVal ParameterValue As String, ByVal Description As String, ByVal MinValue As Double, ByVal MinValueType As Integer, ByVal MaxValue As Double, ByVal MaxValueType As Integer, ByVal ShowMessage As Boolean, ByVal Units As String, ByRef OutOfRange As Boolean)
+        Dim Value As Double
+        Dim MsgStr As String = ""
+        Dim UnitsText As String = ""
+
+        If Len(Trim(Units)) > 0 Then UnitsText = " " & Trim(Units)
+
+        If Not IsNumeric(ParameterValue) Then
+            MsgStr = "Improper entry for " & Description & "."
+        Else
+            Value = CDbl(ParameterValue)
+            If (MinValueType = magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo And Value < MinValue) Or (MinValueType = magnitudeValueTypeEnum.magnitudeGreaterThan And Value <= MinValue) Then
+                MsgStr = "The " & Description & " must be greater than " & IIf(MinValueType = magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, "or equal to ", "") & ToSTR(MinValue) & UnitsText & "."
+            ElseIf (MaxValueType = 0 And Value > MaxValue) Or (MaxValueType = 1 And Value >= MaxValue) Then
+                MsgStr = "The " & Description & " must be less than " & IIf(MaxValueType = 0, "or equal to ", "") & ToSTR(MaxValue) & UnitsText & "."
+            End If
+        End If
+
+        If Len(MsgStr) = 0 Then
+            OutOfRange = False
+            Exit Sub
+        End If
+
+        OutOfRange = True
+        If ShowMessage Then MsgBox(MsgStr & " Please enter a new " & Description & ".", MsgBoxStyle.Exclamation, AFTAppName)
+    End Sub
+
 End Module

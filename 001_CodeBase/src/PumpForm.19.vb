@@ -404,7 +404,7 @@ Partial Friend Class PumpForm
         End If
     End Sub
 
-    Private Sub PumpModelTabInput_Changed() Handles OPT_Type_VFD.CheckedChanged, OPT_Type_PumpCurve.CheckedChanged,
+    Private Sub PumpModelTabInput_Changed() Handles OPT_Speed_Variable.CheckedChanged, OPT_Type_PumpCurve.CheckedChanged,
         TXT_AssignedFlowPressure.TextChanged, OPT_BEPFlow_UserSpecified.CheckedChanged
         ' The graph is not redrawn while the form loads or when no pump configuration is selected.
         If LoadFlag Or FormJctObj.JPump.CurrentConfig <= 0 Then Exit Sub

@@ -55,10 +55,14 @@ Friend Class RENVEVIAPageConfig
         End Set
     End Property
 
-    Public ReadOnly Property Image As Image
+    ' Setting it replaces the picture (Nothing removes it); the path stays as it was.
+    Public Property Image As Image
         Get
             Return mImage
         End Get
+        Set(value As Image)
+            mImage = value
+        End Set
     End Property
 
     Public Function Clone() As RENVEVIAPageConfig

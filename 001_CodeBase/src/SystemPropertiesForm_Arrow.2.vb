@@ -221,7 +221,7 @@ Partial Friend Class SystemPropertiesForm_Arrow
 					' Single-fluid keys are MixKey(0, 0) plus the IR, mixture parents use
 					' MixKey(1, n), and components use MixKey(2, n) plus their IR. BTN_Add_Click
 					' detects duplicates by key, so these formats must stay distinct.
-					CNode_Parent = AddNodeToTreeView(Me.TVW_ProjectFluids, "", MixKey(0, 0) & .CPFluid_IR, .FluidName, -1, Nothing)
+					CNode_Parent = AddNodeToTreeView(Me.TVW_ProjectFluids, "", MixKey(0, 0) & .CPFluidIR, .FluidName, -1, Nothing)
 					
 					AddNewAlias((CNode_Parent.Text))
 					SetAliasName((CNode_Parent.Text), .FluidNameAlias)
@@ -237,7 +237,7 @@ Partial Friend Class SystemPropertiesForm_Arrow
 						' the Tag, e.g. 0.25 shows "(25%)" with Tag 0.25. SaveChempakFluid strips
 						' the text suffix and reads the fraction back from the Tag.
 						NodeText = .CPMixture(I).Fluidname & " (" & (100 * .CPMixture(I).MixtureFraction) & "%)"
-						KeyText = MixKey(2, .CPMixtureNumber) & .CPMixture(I).Fluid_IR
+						KeyText = MixKey(2, .CPMixtureNumber) & .CPMixture(I).FluidIR
 						
 						CNode_Child = AddNodeToTreeView(Me.TVW_ProjectFluids, KeyStr, KeyText, NodeText, -1, Nothing)
 						
@@ -309,7 +309,7 @@ Partial Friend Class SystemPropertiesForm_Arrow
 				With SystemData.ProjectFluid(TempCount)
 					' Every Chempak entry, single or mixture, is typed as a Chempak mixture. IR
 					' and mixture number are what tell them apart.
-					.FluidType = FluidTypeEnum.FluidTypeChempakMixture
+					.FluidType = FluidMixPureMixture
 					
 					If SysPropFluidType(CStr(CNode_Parent.Tag)) = 1 Then
 						.FluidName = RemoveEndParentheticalString(CNode_Parent.Text)
@@ -516,7 +516,7 @@ Partial Friend Class SystemPropertiesForm_Arrow
 							.CopyMeFromFluidData(SystemData.ProjectFluid(1), False, False)
 							.FluidName = SaveName
 							.FluidReadOnly = False
-							.FluidType = FluidTypeEnum.FluidTypeArrowSingle
+							.FluidType = FluidPureAFT
 						Else
 							'UPGRADE_WARNING: Screen property Screen.MousePointer has a new behavior. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6BA9B8D2-2A32-4B6E-8D36-44949974A5B4"'
 							System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default

@@ -131,7 +131,7 @@ Partial Friend Class SystemPropertiesForm_Arrow
                 If NumLinesRead > 0 Then
                     FluidNCountProject = 1
                     FluidData(FluidCounter) = New CFluid
-                    FluidData(FluidCounter).ParseData(FluidText, False, False)
+                    FluidData(FluidCounter).ParseData(FluidText)
                     ' Only entries with at least one component are listed. An entry whose "Fluid
                     ' n" line was missing stays Nothing, but it is never listed, so it is never
                     ' read after the dialog.

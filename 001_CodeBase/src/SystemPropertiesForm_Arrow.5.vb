@@ -206,7 +206,7 @@ ExitSub:
         TVW_ProjectFluids.Nodes.Clear()
         ' The ASME choice shows a single steam node and no list to pick from, so the alias
         ' controls are shown and the add and mixture buttons are hidden.
-        AddNodeToTreeView(TVW_ProjectFluids, "", FluidNodeEnum.eNodeASME97Steam)
+        AddNodeToTreeView(TVW_ProjectFluids, "", "Steam", "Steam")
         LVW_AvailableFluids.Visible = False
 
 

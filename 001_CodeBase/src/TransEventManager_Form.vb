@@ -43,7 +43,7 @@ Friend Class TransEventManager_Form
         TransientEventMod.CopyMultiConditionEvents(TransientEventMultiConditionListLocal, TransientEventMod.TransientEventMultiConditionList)
         TransientEventMod.CopySimpleEvents(TransientEventSimpleListLocal, TransientEventMod.TransientEventSimpleList)
         Dropvar = True
-        ComponentData.AutoConnectAll(Dropvar, False)
+        ComponentData.AutoConnectAll(Dropvar)
 
         Dropvar = True
         ComponentData.SetModelDefinedStatus(FMPId, Dropvar)

@@ -254,10 +254,10 @@ Partial Friend Class TransferEPA_Form
                         'Export pump and its upstream/downstream bookends
                         AddUpstreamBookend(JUNCTION, isHorizontal, upBkendNum, EPA, Xmax, Ymax)
 
-                        ' Only variable-speed pumps with a current configuration get a curve. The
+                        ' Only pumps given by a curve with a current configuration get a curve. The
                         ' curve ID comes from NumCurves, which tank volume curves share, so all
                         ' curves get distinct IDs "1", "2", ....
-                        If JUNCTION.JPump.PumpType = PumpTypes.VARIABLESPEED Then
+                        If JUNCTION.JPump.PumpType = PumpTypeEnum.PumpTypeCurve Then
                             If JUNCTION.JPump.CurrentConfig <> 0 Then
                                 answer = JUNCTION.JPump.CurrentConfig
                                 pumpDataFileName = JUNCTION.JPump.PumpConfig(answer).RawDataFileName
@@ -467,11 +467,11 @@ Partial Friend Class TransferEPA_Form
                 If JUNCTION.JctType = 12 Then
                     Continue For
                 ElseIf JUNCTION.JctType = 16 Then
-                    If JUNCTION.JSpray.LossType = SprinklerHydraulics.AbsoluteHydraulics Then
+                    If JUNCTION.JSpray.LossType = 0 Then ' CdA
                         DemandVal = JUNCTION.JSpray.LossValue
                         EPA.AddEmitter(JUNCTION.Number, DemandVal)
 
-                    ElseIf JUNCTION.JSpray.LossType = SprinklerHydraulics.K_Factor Then
+                    ElseIf JUNCTION.JSpray.LossType = 1 Then ' sprinkler K
                         If JUNCTION.JSpray.PressureUnits = "psid" Then
                             DemandVal = JUNCTION.JSpray.LossValue
                         Else

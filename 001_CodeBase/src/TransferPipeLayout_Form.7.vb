@@ -152,7 +152,7 @@ Partial Friend Class TransferPipeLayout_Form
 			If pobj.PropDiameterUnits <> "" Then
 				PipeObj(pipeindex).ID = pobj.PropDiameter
 				PipeObj(pipeindex).IDUnits = pobj.PropDiameterUnits
-				PipeObj(pipeindex).UpdatePipeOnMSTAndIDChange(False)
+				PipeObj(pipeindex).UpdatePipeOnMSTAndIDChange()
 			End If
 			If pobj.PropLengthUnits <> "" Then
 				PipeObj(pipeindex).LengthUnits = pobj.PropLengthUnits
@@ -191,7 +191,7 @@ Partial Friend Class TransferPipeLayout_Form
 					PipeObj(pipeindex).PipeLossString = PipeObj(pipeindex).mvarAddLossObj.BuildLossString()
 
 				Next
-				PipeObj(pipeindex).UpdatePipeOnMSTAndIDChange(False)
+				PipeObj(pipeindex).UpdatePipeOnMSTAndIDChange()
 			End If
 
 			If pobj.PipeRENVEVIAMaterial <> "" Then

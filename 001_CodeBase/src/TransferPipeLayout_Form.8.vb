@@ -317,14 +317,14 @@ Partial Friend Class TransferPipeLayout_Form
                                     .ElevationUnits = "meters"
                                 End If
                                 ' Only these two applications copy the emitter coefficient into
-                                ' LossValue. The others mark the loss type as EPACoefficient and
+                                ' LossValue. The others set the sprinkler K loss type (1) and
                                 ' leave LossValue unset here.
                                 If GetAppNumber("") = ApplicationNumber.TransferPipeLayout Or GetAppNumber("") = ApplicationNumber.StaticMixerDesign Then
                                     .JSpray.LossValue = CSng(pObj.EPAJct.emitter.FlowCoefficient)
-                                    .JSpray.LossType = SprayLossType.Standard 'this is an exponent and the EPANet emitter has an exponent of 0.5
+                                    .JSpray.LossType = 1 'sprinkler K: flow per square root of pressure, the EPANet emitter's exponent of 0.5
                                     .JSpray.SpargerHoles = 1
                                 Else 'some form of conversion equation
-                                    .JSpray.LossType = SprayLossType.EPACoefficient
+                                    .JSpray.LossType = 1 'sprinkler K, as the EPANet emitter coefficient
                                 End If
 
                                 Select Case EPA.EPAInfo.options.Units

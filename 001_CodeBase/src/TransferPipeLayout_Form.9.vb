@@ -156,7 +156,7 @@ SkipObject:
                 ' Only PCF imports are re-checked. The loops start at 1, so index 0 of PipeObj and
                 ' JctObj is not touched.
                 For PipeIdx As Integer = 1 To PipeObj.Length - 1
-                    PipeObj(PipeIdx).UpdatePipeOnMSTAndIDChange(True)
+                    PipeObj(PipeIdx).UpdatePipeOnMSTAndIDChange()
                     PipeObj(PipeIdx).IsPipeDefined(True, False)
                 Next PipeIdx
                 For Jctindex = 1 To JctObj.Length - 1
@@ -461,7 +461,7 @@ SkipObject:
             Next
             TempSelectedPipes.Clear()
             Call SetSelectedArrays()
-            FORMWorkspace.UpdateSelectionCount(True, True)
+            FORMWorkspace.UpdateSelectionCount()
         Catch ex As Exception
 
         End Try

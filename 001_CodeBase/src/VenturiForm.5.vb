@@ -240,12 +240,11 @@ ErrorHandler:
             ' Base Area
             .BaseAreaUnits = "None"
             .BaseAreaType = CMB_BaseAreaType.AFTListSelectedValue
-            ' A negative value means nothing is selected, and it falls back to the larger of the
-            ' connected pipes.
-            If .BaseAreaType < 0 Then .BaseAreaType = userbaseareaEnum.baseareaLargerOfConnectedPipes
-            ' This relies on enum order: every base area type at or above baseareaUserDefined
-            ' takes its value from the user box.
-            If .BaseAreaType >= userbaseareaEnum.baseareaUserDefined Then
+            ' A negative value means nothing is selected, and it falls back to the upstream pipe
+            ' area, the junction's default.
+            If .BaseAreaType < 0 Then .BaseAreaType = BaseAreaTypeEnum.baseareaUpstream
+            ' The user specified area and diameter take their value from the user box.
+            If .BaseAreaType = BaseAreaTypeEnum.baseareaUserArea Or .BaseAreaType = BaseAreaTypeEnum.baseareaUserDiameter Then
                 .BaseAreaValue = CSingle(TXT_UserBaseArea.Text, False, False)
                 .BaseAreaUnits = CMB_UserBaseAreaUnits.Text
             Else
@@ -475,18 +474,18 @@ ErrorHandler:
                 TXT_UserBaseArea.Text = ""
             Else
                 Select Case CMB_BaseAreaType.AFTListSelectedValue
-                    Case userbaseareaEnum.baseareaLargerOfConnectedPipes, _
-                    userbaseareaEnum.baseareaSmallerOfConnectedPipes, _
-                    userbaseareaEnum.baseareaCrossSectionalAreaIsRestricted, _
-                    userbaseareaEnum.baseareaConstantAreaAllLosses
+                    Case BaseAreaTypeEnum.baseareaUpstream, _
+                    BaseAreaTypeEnum.baseareaUpstreamReduced, _
+                    BaseAreaTypeEnum.baseareaDownstream, _
+                    BaseAreaTypeEnum.baseareaDownstreamReduced
 
-                        ' These types take their area from the pipes or restriction, so the user
+                        ' These types take their area from the connected pipes, so the user
                         ' box is emptied and disabled.
                         CMB_UserBaseAreaUnits.BindStart()
                         TXT_UserBaseArea.Text = ""
                         CMB_UserBaseAreaUnits.Enabled = False
                         EnableTextBox(TXT_UserBaseArea, False, True, False)
-                    Case userbaseareaEnum.baseareaLargerOfFlowAreaAndConnectedPipes
+                    Case BaseAreaTypeEnum.baseareaUserArea
                         CMB_UserBaseAreaUnits.Enabled = True
                         EnableTextBox(TXT_UserBaseArea, True, True, False)
                         Call Load_Area_Units(CMB_UserBaseAreaUnits)
@@ -496,10 +495,10 @@ ErrorHandler:
                             ' area unit list in the same order.
                             CMB_UserBaseAreaUnits.SelectedIndex = CMB_FlowAreaUnits.SelectedIndex
                         End If
-                    Case userbaseareaEnum.baseareaRestrictedAreaIsVenturiThroat
+                    Case BaseAreaTypeEnum.baseareaUserDiameter
                         CMB_UserBaseAreaUnits.Enabled = True
                         EnableTextBox(TXT_UserBaseArea, True, True, False)
-                        ' For the throat option the user value is entered in diameter units, not
+                        ' For the diameter option the user value is entered in diameter units, not
                         ' area units.
                         Call Load_Diameter_Units(CMB_UserBaseAreaUnits)
                         If TXT_UserBaseArea.Enabled And TXT_UserBaseArea.Visible Then

@@ -236,6 +236,15 @@ Partial Module WORKMOD
         Next MatlIdx
     End Function
 
+    ' The ShowOnWorkspace codes another version gives a junction shown as undefined and a hidden
+    ' one. This program's junctions take ShowOnWorkspace 5 (CJctCommon) and have neither state,
+    ' so the codes are numbers no junction takes here and LoadAndSetupJctIcon's test of them is
+    ' never true.
+    Private Enum JctWSOptionEnum
+        WSShowAsUnDef = -1
+        WSShowAsHidden = -2
+    End Enum
+
     'Sets up junction object (assigns icon, etc), and add it to the workspace if doing IsoView paste
     Public Sub LoadAndSetupJctIcon(ByRef JctIndex As Integer, ByVal WrkSpace As AFTDiagram, ByVal DisaplayMessages As Boolean, Optional ByRef UseImageIndex As Integer = 0)
         Dim ErrNumber As Integer

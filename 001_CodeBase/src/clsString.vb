@@ -86,6 +86,11 @@ Friend Class clsString
         MyBase.New()
         Class_Initialize_Renamed()
     End Sub
+    ' Starts the string with InitialText.
+    Public Sub New(ByVal InitialText As String)
+        Me.New()
+        Add(InitialText)
+    End Sub
     Public Sub Clear()
         m_Pos = 1
         m_Data = Space(10000)

@@ -263,4 +263,39 @@ Friend Class AFTCheckedListBox
     End Sub
 
 
+    ''' <summary>
+    ''' Removes the first entry holding this value; a value not in the list removes nothing.
+    ''' </summary>
+    Friend Sub AFTDeleteItem(ByVal value As Integer)
+
+        For i = 0 To AFTList.Count - 1
+            If AFTList(i).Value = value Then
+                AFTList.RemoveAt(i)
+                Exit Sub
+            End If
+        Next
+
+    End Sub
+
+    ''' <summary>
+    ''' Only Name changes, never Value or the check state. ItemIndex counts in Items and is then
+    ''' used on AFTList, so the two must be in the same order, as they are while bound.
+    ''' </summary>
+    Public Function AFTListChangeNameText(ByRef ItemIndex As Integer, ByRef NewNameString As String) As Boolean
+        Try
+            If ItemIndex >= 0 And ItemIndex <= Items.Count - 1 Then
+                Dim WasChecked As Boolean = GetItemChecked(ItemIndex)
+                CType(Items(ItemIndex), AFTListItem).Name = NewNameString
+                ' ResetItem raises a change for this one position, so the control redraws that
+                ' row; the check state is put back in case the rebinding cleared it.
+                AFTList.ResetItem(ItemIndex)
+                SetItemChecked(ItemIndex, WasChecked)
+                Return True
+            End If
+            Return False
+        Catch ex As Exception
+            Return False
+        End Try
+    End Function
+
 End Class

@@ -69,6 +69,17 @@ Friend Class AFTComboBox
     Friend Sub AFTListAdd(ByVal Name As String, ByVal value As Integer)
         AFTList.Add(New AFTListItem(Name, value))
     End Sub
+    ''' <summary>
+    ''' Adds a unit that the loaded unit list lacks (Units, shown as Name) at Position, or at the
+    ''' end when Position is -1. It is no unit of the list's family, so its value is -1.
+    ''' </summary>
+    Friend Sub AFTListAdd(ByVal Name As String, ByVal Units As String, ByVal Position As Integer)
+        If Position < 0 Then
+            AFTList.Add(New AFTListItem(Name, -1))
+        Else
+            AFTList.Insert(Position, New AFTListItem(Name, -1))
+        End If
+    End Sub
     Friend Sub AFTListInsert(ByVal LineNum As Integer, ByVal Name As String, ByVal value As Integer)
         ' LineNum must be between 0 and the item count; otherwise the insert throws.
         AFTList.Insert(LineNum, New AFTListItem(Name, value))

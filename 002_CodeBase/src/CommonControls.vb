@@ -448,6 +448,30 @@ DoReturn:
 
     End Function
 
+    Public Function Find_ListBox_ItemData_ListIndex(ByVal LocalList As AFTCheckedListBox, ByVal ListItemData As Long) As Integer
+
+        '   *
+        '   *  Purpose: Return the index in the checked list that has the associated 'ListItemData',
+        '   *           Return -1 if it does not exist.
+        '   *
+
+        Dim i As Long
+
+        If EXE_Mode Then On Error Resume Next
+
+        With LocalList
+            For i = 0 To .Items.Count - 1
+                If .AFTList(i).Value = ListItemData Then
+                    Find_ListBox_ItemData_ListIndex = i
+                    Exit Function
+                End If
+            Next i
+        End With
+
+        Find_ListBox_ItemData_ListIndex = -1
+
+    End Function
+
     ''' <summary>
     ''' Same matching rule as Find_ComboBox_ListIndex, including the "psi" and "psf" prefix match,
     ''' MatchWord and IgnoreCase.

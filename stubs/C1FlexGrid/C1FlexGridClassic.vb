@@ -1070,15 +1070,13 @@ Namespace C1.Win.C1FlexGrid.Classic
             End Set
         End Property
 
-        Public ReadOnly Property ComboItem(ByVal index As Integer) As String
-            Get
-                Dim cb As ComboBox = TryCast(Editor, ComboBox)
-                If cb IsNot Nothing AndAlso index >= 0 AndAlso index < cb.Items.Count Then Return CStr(cb.Items(index))
-                Dim list As String() = ComboForCell(CurRow, CurCol).TrimStart("|"c).Split("|"c)
-                If index >= 0 AndAlso index < list.Length Then Return list(index)
-                Return ""
-            End Get
-        End Property
+        Public Function ComboItem(ByVal index As Integer) As String
+            Dim cb As ComboBox = TryCast(Editor, ComboBox)
+            If cb IsNot Nothing AndAlso index >= 0 AndAlso index < cb.Items.Count Then Return CStr(cb.Items(index))
+            Dim list As String() = ComboForCell(CurRow, CurCol).TrimStart("|"c).Split("|"c)
+            If index >= 0 AndAlso index < list.Length Then Return list(index)
+            Return ""
+        End Function
 
         Public Sub EditCell()
             BeginEdit(CurRow, CurCol, Nothing)

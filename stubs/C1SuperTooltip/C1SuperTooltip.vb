@@ -92,6 +92,12 @@ Namespace C1.Win.C1SuperTooltip
             ShowAt(text, control, control.PointToClient(Cursor.Position), 0)
         End Sub
 
+        ' A tooltip under a tool strip item, shown on the strip that holds it.
+        Public Sub Show(ByVal text As String, ByVal item As ToolStripItem, ByVal duration As Integer)
+            If item.Owner Is Nothing Then Exit Sub
+            ShowAt(text, item.Owner, New Point(item.Bounds.Left, item.Bounds.Bottom), duration)
+        End Sub
+
         Private Sub ShowAt(ByVal text As String, ByVal control As Control, ByVal location As Point, ByVal duration As Integer)
             If control Is Nothing Then Return
             Dim e As New PopupEventArgs(control, control.PointToScreen(location))

@@ -46,8 +46,6 @@ Namespace DevExpress.XtraTreeList
         Public Event SelectionChanged As EventHandler
         Public Event LayoutUpdated As EventHandler
         Public Event ShownEditor As EventHandler
-        Public Event BeginSort As EventHandler
-        Public Event EndSort As EventHandler
 
         Public Sub New()
             Nodes = New TreeListNodes(Me, Nothing)
@@ -707,7 +705,6 @@ Namespace DevExpress.XtraTreeList
 
         ''' <summary>Sorts the children of a node (Nothing: the root nodes) by a column's values.</summary>
         Public Sub Sort(node As TreeListNode, column As TreeListColumn, order As SortOrder, recursive As Boolean)
-            RaiseEvent BeginSort(Me, EventArgs.Empty)
             Dim sign = If(order = SortOrder.Descending, -1, 1)
             Dim cmp As Comparison(Of TreeListNode) =
                 Function(a, b)
@@ -724,7 +721,18 @@ Namespace DevExpress.XtraTreeList
                     Return sign * String.Compare(v1.ToString(), v2.ToString(), StringComparison.CurrentCultureIgnoreCase)
                 End Function
             If node Is Nothing Then Nodes.Sort(cmp, recursive) Else node.Nodes.Sort(cmp, recursive)
-            RaiseEvent EndSort(Me, EventArgs.Empty)
+        End Sub
+
+        Private mSortLock As Integer
+
+        ''' <summary>Puts off re-sorting while values change; EndSort sorts once by the sort column.</summary>
+        Public Sub BeginSort()
+            mSortLock += 1
+        End Sub
+
+        Public Sub EndSort()
+            If mSortLock > 0 Then mSortLock -= 1
+            If mSortLock = 0 Then Sort()
         End Sub
 
         Public Sub Sort()

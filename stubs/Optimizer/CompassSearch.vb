@@ -155,7 +155,9 @@ Friend Class CompassSearch
     ''' One step of a reverse-communication run, as DOT, ALLDOT, ALLDOTC and OPTIM take it: Info 0
     ''' starts a run, and on return Info 1 asks for the objective and constraints at X, Info 0 says
     ''' the run is over. IPRM(19) (the 19th entry after IPRM's first) is 0 when an evaluation is
-    ''' asked for and -1 when not; IPRM(18), the error code, is 0.
+    ''' asked for and -1 when not; IPRM(18), the error code, is 0. The objective is always
+    ''' minimised: the program hands it over already signed for that (its objective update negates
+    ''' it for a maximisation), so MinMax is not applied a second time.
     ''' </summary>
     Friend Shared Sub RunStep(ByRef Info As Integer, ByVal NDV As Integer, ByVal NCON As Integer, ByRef X As Double, ByRef XL As Double, ByRef XU As Double, ByRef Obj As Double, ByVal MinMax As Integer, ByRef G As Double, ByRef IPRM As Integer)
         SetAt(IPRM, 17, 0)
@@ -165,7 +167,7 @@ Friend Class CompassSearch
             Return
         End If
         If Info = 0 Then
-            Current.Start(NDV, X, XL, XU, MinMax = 1)
+            Current.Start(NDV, X, XL, XU, False)
             Info = 1
             SetAt(IPRM, 18, 0)
         ElseIf Current.Advance(X, Obj, G, NCON) Then
