@@ -259,4 +259,35 @@ ErrHand:
     End Sub
 
 
+
+    ''' <summary>
+    ''' Shows (Show) or hides the Darby 3K fields of the tab page TabPageNumber (the bends, valves
+    ''' and check valves pages have them): the labels and the K1, Ki and Kd of loss item IDNumber.
+    ''' </summary>
+    Private Sub ShowHide3KLossFields(ByVal Show As Boolean, ByVal TabPageNumber As Integer, ByVal IDNumber As Integer)
+        Dim Fields() As System.Windows.Forms.Label
+        Dim Field As System.Windows.Forms.Label
+
+        If EXE_Mode Then On Error Resume Next
+        If TabPageNumber < 0 Or TabPageNumber >= TAB_Losses.TabPages.Count Then Exit Sub
+
+        For Each Fields In New System.Windows.Forms.Label()() { _
+                New System.Windows.Forms.Label() {LBL_K1_Bends, LBL_Ki_Bends, LBL_Kd_Bends, LBL_LossK1_Bends, LBL_LossKi_Bends, LBL_LossKd_Bends}, _
+                New System.Windows.Forms.Label() {LBL_K1_Valves, LBL_Ki_Valves, LBL_Kd_Valves, LBL_LossK1_Valves, LBL_LossKi_Valves, LBL_LossKd_Valves}, _
+                New System.Windows.Forms.Label() {LBL_K1_CheckValves, LBL_Ki_CheckValves, LBL_Kd_CheckValves, LBL_LossK1_CheckValves, LBL_LossKi_CheckValves, LBL_LossKd_CheckValves}}
+            If TAB_Losses.TabPages(TabPageNumber).Contains(Fields(0)) Then
+                For Each Field In Fields
+                    Field.Visible = Show
+                Next Field
+                If Show And IDNumber > 0 Then
+                    With AddLossMgr.AddLossItem(IDNumber)
+                        Fields(3).Text = ToSTR(.LossValue)
+                        Fields(4).Text = ToSTR(.LossValue2)
+                        Fields(5).Text = ToSTR(.LossValue3)
+                    End With
+                End If
+            End If
+        Next Fields
+
+    End Sub
 End Class

@@ -345,7 +345,7 @@ Partial Friend Class CScenario
                                             'make the final name equal to the new name that they should be. This
                                             'occured in conjunction with Titan 6.0 since new materials were being
                                             'introduced.
-                                            PIPEMod.ConvertOldRENVEVIAMaterial(NameFileName, NewMatDB, NewNameDB)
+                                            PIPEMod.ConvertOldAFTMaterial(NameFileName, NewMatDB, NewNameDB)
                                             ' A line is rebuilt only when the name changed;
                                             ' otherwise it is written back exactly as read.
                                             ' FilePos is 1-based and points past the fourth field,

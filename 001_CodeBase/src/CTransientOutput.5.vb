@@ -259,10 +259,13 @@ Partial Friend Class CTransientOutput
                                    Optional ByRef localTimeStep As Integer = -1, _
                                    Optional ByRef Units As String = "None", _
                                    Optional ByRef ReturnInBaseUnits As Boolean = True, _
-                                   Optional ByRef ObjectFluidID As Integer = 0) As Single
+                                   Optional ByRef ObjectFluidID As Integer = 0, _
+                                   Optional ByRef Averaged As Boolean = False) As Single
 
         'ObjectFluidID will be positive for Fluids output.  It specifies which fluid because all the fluids
         'consitute one parameter (e.g., density).
+        'Averaged asks for the value over the stored step rather than at its instant. The file keeps a
+        'single value per object, parameter and stored step, so both are the value read below.
 
         If ParameterOK(ObjectType, ObjectIndex, ParamType, ObjectFluidID) = False Then
             ' The flag value is returned before the file state is checked, so an invalid request
@@ -339,8 +342,12 @@ Partial Friend Class CTransientOutput
                 Optional ByRef timeStepStart As Integer = -1, _
                 Optional ByRef timeStepEnd As Integer = -1, _
                 Optional ByRef Units As String = "None", _
-                Optional ByRef ReturnInBaseUnits As Boolean = True)
+                Optional ByRef ReturnInBaseUnits As Boolean = True, _
+                Optional ByRef Averaged As Boolean = False, _
+                Optional ByRef TimeValues() As Single = Nothing)
 
+        ' TimeValues returns, beside each value, the time of its step in seconds (1-based like
+        ' RangeValues).
         ' Fluid ID 0 is always used here, so a range never selects a particular fluid.
         If ParameterOK(ObjectType, ObjectIndex, ParamType, 0) = False Then Exit Sub
 
@@ -369,14 +376,16 @@ Partial Friend Class CTransientOutput
 
         ' RangeValues is 1-based, and slot 0 is left unused.
         ReDim RangeValues(NumPoints)
+        ReDim TimeValues(NumPoints)
         Dim Time As Single
         Dim TimeStep As Integer
         For i As Integer = 1 To NumPoints
             TimeStep = (i - 1) * Frequency + startindex
+            TimeValues(i) = StartTime + TimeStep * DeltaTime
 
             ' This call keeps its default of base units, so any unit conversion is done once,
             ' below.
-            Dim value As Single = GetSingleValue(ObjectType, ObjectIndex, ParamType, localTimeStep:=TimeStep)
+            Dim value As Single = GetSingleValue(ObjectType, ObjectIndex, ParamType, localTimeStep:=TimeStep, Averaged:=Averaged)
 
             If ReturnInBaseUnits Then
                 RangeValues(i) = value
@@ -515,6 +524,8 @@ Partial Friend Class CTransientOutput
                     ReadTransWHDesc()
                 ElseIf OrigFileAppNum = appNumbers.appNumberXStream Then
                     ReadXStreamDesc()
+                Else
+                    SetOneComputeSectionPerPipe()
                 End If
 
                 FileInfoExists = True

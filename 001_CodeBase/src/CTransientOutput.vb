@@ -144,7 +144,7 @@ Partial Friend Class CTransientOutput
 
     Private PipeStartRec() As Long
     Private JctStartRec() As Long
-    Private PipeNumComputeSec() As Object
+    Friend PipeNumComputeSec() As Object
     Private PipeWHSumStartRec() As Long
     Private PipeTransWHOutType() As Integer
     Private PipeNumOutputSections() As Integer

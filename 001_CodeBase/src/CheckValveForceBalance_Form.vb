@@ -520,7 +520,7 @@ Partial Public Class CheckValveForceBalance_Form
         ' Both branches draw the same layers and differ only in the base bitmap. A change to one
         ' branch must be copied to the other.
         If CHK_SwingEnableCounterweight.Checked = True Then
-            With Graphics.FromImage(DiagBaseCW)
+            With System.Drawing.Graphics.FromImage(DiagBaseCW)
                 'Draw Layer 1 (lowest)
                 If OPT_SwingCheck.Checked And CHK_SwingIncludeSpring.Checked Then
                     .DrawImage(DiagSpringInputs, TopLeft)
@@ -563,7 +563,7 @@ Partial Public Class CheckValveForceBalance_Form
             ' The picture box is given the same bitmap object that was just drawn into.
             PIC_CheckValveDiagram.Image = DiagBaseCW
         Else
-            With Graphics.FromImage(DiagBase)
+            With System.Drawing.Graphics.FromImage(DiagBase)
                 'Draw Layer 1 (lowest)
                 If OPT_SwingCheck.Checked And CHK_SwingIncludeSpring.Checked Then
                     .DrawImage(DiagSpringInputs, TopLeft)

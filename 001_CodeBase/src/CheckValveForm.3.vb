@@ -690,7 +690,7 @@ Partial Friend Class CheckValveForm
                 TempRawDataObj = Nothing
                 TempRawDataObj = New CRawDataSet
                 FormJctObj.RawDataFileName = "None"
-                TempString = CustomJctObj(CustomIndex).JRawData(1).BuildDataSetData()
+                TempString = CustomJctObj(CustomIndex).RawDataSet(1).BuildDataSetData()
                 TempLine = 1
                 TempRawDataObj.ParseDataSetData(TempString, TempLine)
                 TempRawDataObj.RefKey = "None"

@@ -195,10 +195,10 @@ Partial Friend Class CheckValveForm
 		' the next line.
 		If ((TempRawDataObj IsNot Nothing) And TempRawDataOverwrite > 0) Then
 			COMPDATA.SetRawData(TempRawDataObj, TempRawDataOverwrite)
-			If TempRawDataOverwrite = 3 Then COMPDATA.RawDataManager.UpdateDataForAllReferences(FormJctObj, CompDataBackupFileEnum.compDataBackupCmtEquipProp, FormJctObj.RawDataFileName, TempRawDataObj.RefKey, 0)
+			If TempRawDataOverwrite = 3 Then COMPDATA.RawDataManager.UpdateDataForAllReferences(FormJctObj, 1, FormJctObj.RawDataFileName, TempRawDataObj.RefKey, 0)
 			FormJctObj.RawDataFileName = TempRawDataObj.RefKey
 		ElseIf ((FormJctObj.RawDataFileName <> JctObj(CurrentJctIndex).RawDataFileName) And Not EmptyString(FormJctObj.RawDataFileName)) Then 
-			TempRawDataOverwrite = RawDataOverwriteOpt.overwriteOptionNew
+			TempRawDataOverwrite = 4
 		End If
 		
 		
@@ -208,7 +208,7 @@ Partial Friend Class CheckValveForm
 		If Not EmptyString(FormJctObj.CustomName) Then 'changed to check for CustomName '20060228
 			
 			k = FormJctObj.JCheckValve.BuildJctTypeData(True)
-			k = FormJctObj.JCheckValve.BuildJctTypeScenarioData(CustomDataObjectTypeEnum.customObjectJct, CustomCurveTypeEnum.customCurveNone, k, 0, 2, OriginalCustomData, 0, 0, RestrictedDataSourceUsage, "", -1, 0, 0, 0)
+			k = FormJctObj.JCheckValve.BuildJctTypeScenarioData(3, 2, k, 0, 2, OriginalCustomData, 0, 0, RestrictedDataSourceUsage, "", -1, 0, 0, 0)
 			If FormUsage <> specwinUsageEnum.specwinUsageCustomJctEdit Then k = FormJctObj.JCheckValve.RemoveNonCustomData(k) 'call to remove anything not covered by custom data
 			If Not AreAllFieldsNull(k, 1) Then
 				FormJctObj.CustomName = "None"
@@ -222,7 +222,7 @@ Partial Friend Class CheckValveForm
 			.ClearAllDesignAlerts()
 			Dim li As AFTListItem
 			For	Each li In LST_DesignAlerts.CheckedItems
-				.AddDesignAlert(li.Value, NotesFlagsEnum.compIsUserAlert, objtypesEnum.objtypeJct)
+				.AddDesignAlert(li.Value, 2, objtypesEnum.objtypeJct)
 			Next li
 			
 		End With

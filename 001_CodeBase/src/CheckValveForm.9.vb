@@ -223,7 +223,7 @@ Partial Friend Class CheckValveForm
         xy(1) = New CRawDataSet
         With xy(1)
             Call .ResetNumYGroups(1)
-            .XUnits = ParameterData.PreferredUnits(PropertyType.P_ANGLE)
+            .XUnits = ParameterData.PreferredUnits(ANGLE_UNITS)
             .YUnits(1) = "None"
         End With
 

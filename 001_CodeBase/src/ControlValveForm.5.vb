@@ -416,10 +416,10 @@ Partial Friend Class ControlValveForm
         Call CheckSpecWinTemperature(TXT_InitialTemperature, CMB_InitialTemperatureUnits, TJctNum_Renamed)
 
         Select Case GetOption(FRM_Loss, -1)
-            Case lossTypeEnum.loss_Constant 'constant Loss, then Loss value must be GE 0
+            Case 1 'K constant (the options' Tags): constant Loss, then Loss value must be GE 0
                 Call CheckParameterMagnitude(TXT_Loss, "Loss Factor", 0, magnitudeValueTypeEnum.dimensionlessValue, 0, magnitudeValueTypeEnum.noNegValue, TJctNum_Renamed, False)
 
-            Case lossTypeEnum.loss_FixedLoss 'Fixed loss, then Cv and PipeID must be greater than 0
+            Case 0 'Cv: Fixed loss, then Cv and PipeID must be greater than 0
                 If OPT_FixedLoss.Checked Then
                     Call CheckParameterMagnitude(TXT_Loss, "Valve Cv", 0, magnitudeValueTypeEnum.velocityValue, 0, magnitudeValueTypeEnum.noNegValue, TJctNum_Renamed, False)
                     Call CheckParameterMagnitude(TXT_Xt, "Valve xt", 0, magnitudeValueTypeEnum.velocityValue, 1, magnitudeValueTypeEnum.dimensionlessValue, TJctNum_Renamed, False)
@@ -444,7 +444,7 @@ Partial Friend Class ControlValveForm
                     ' the form reports failure.
                     Call CheckParameterMagnitude(TXT_ID, "Valve Inner Diameter", 0, magnitudeValueTypeEnum.velocityValue, 1, magnitudeValueTypeEnum.noNegValue, TJctNum_Renamed, False)
                 End If
-            Case lossTypeEnum.loss_KvConstant
+            Case 7 'Kv
                 If OPT_FixedLoss.Checked Then
                     Call CheckParameterMagnitude(TXT_Loss, "Valve Kv", 0, magnitudeValueTypeEnum.velocityValue, 0, magnitudeValueTypeEnum.noNegValue, TJctNum_Renamed, False)
                     Call CheckParameterMagnitude(TXT_Xt, "Valve xt", 0, magnitudeValueTypeEnum.velocityValue, 1, magnitudeValueTypeEnum.dimensionlessValue, TJctNum_Renamed, False)

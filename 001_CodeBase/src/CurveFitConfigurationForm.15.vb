@@ -482,4 +482,31 @@ Partial Friend Class CurveFitConfigurationForm
 
     End Sub
 
+
+    ''' <summary>
+    ''' Adds configuration ConfigIndex of the pump being edited to the form's configurations: the
+    ''' configuration itself (the pump window's copy, which OK writes back) and a copy of its curve
+    ''' raw data set, from the raw data manager when the configuration names one.
+    ''' </summary>
+    Private Sub AddPumpConfig(ByRef LocalJctObj As CJctCommon, ByVal ConfigIndex As Integer, ByVal LocalCallingForm As PumpForm)
+        Dim RawDataIndex As Integer
+
+        If EXE_Mode Then On Error Resume Next
+
+        mvarNumPumpConfigs = mvarNumPumpConfigs + 1
+        ReDim Preserve mvarOriginalConfigIndex(mvarNumPumpConfigs)
+        ReDim Preserve mvarPumpConfig(mvarNumPumpConfigs)
+        ReDim Preserve mvarConfigRawData(mvarNumPumpConfigs)
+
+        mvarOriginalConfigIndex(mvarNumPumpConfigs) = ConfigIndex
+        mvarPumpConfig(mvarNumPumpConfigs) = LocalJctObj.JPump.PumpConfig(ConfigIndex)
+
+        mvarConfigRawData(mvarNumPumpConfigs) = New CRawDataSet
+        mvarConfigRawData(mvarNumPumpConfigs).ResetNumYGroups(NumYGroupsEnum.twogroups)
+        If Not EmptyString(mvarPumpConfig(mvarNumPumpConfigs).RawDataFileName) Then
+            RawDataIndex = COMPDATA.RawDataManager.GetDataSetIndex(mvarPumpConfig(mvarNumPumpConfigs).RawDataFileName)
+            If RawDataIndex > 0 Then mvarConfigRawData(mvarNumPumpConfigs).CopyMeFrom(COMPDATA.RawDataManager(RawDataIndex))
+        End If
+
+    End Sub
 End Class

@@ -19,25 +19,25 @@ Partial Friend Class CurveFitConfigurationForm
         Select Case mvarFluidObj.IndependentVariableType
             Case CFluid.independentVariableTypeEnum.independentVariableTemperature, CFluid.independentVariableTypeEnum.independentVariableSolidRatio
                 NumDataCols = 1
-                If mvarFluidObj(0) Then NumDataCols = NumDataCols + 1
-                If mvarFluidObj(1) Then NumDataCols = NumDataCols + 1
-                If mvarFluidObj(2) Then NumDataCols = NumDataCols + 1
-                If mvarFluidObj(3) Then NumDataCols = NumDataCols + 1
-                If mvarFluidObj(4) Then NumDataCols = NumDataCols + 1
-                If mvarFluidObj(5) Then NumDataCols = NumDataCols + 1
-                If mvarFluidObj(8) Then NumDataCols = NumDataCols + 10
-                If mvarFluidObj(9) Then NumDataCols = NumDataCols + 10
+                If mvarFluidObj.PhysicalPropertyIsDisplayed(0) Then NumDataCols = NumDataCols + 1
+                If mvarFluidObj.PhysicalPropertyIsDisplayed(1) Then NumDataCols = NumDataCols + 1
+                If mvarFluidObj.PhysicalPropertyIsDisplayed(2) Then NumDataCols = NumDataCols + 1
+                If mvarFluidObj.PhysicalPropertyIsDisplayed(3) Then NumDataCols = NumDataCols + 1
+                If mvarFluidObj.PhysicalPropertyIsDisplayed(4) Then NumDataCols = NumDataCols + 1
+                If mvarFluidObj.PhysicalPropertyIsDisplayed(5) Then NumDataCols = NumDataCols + 1
+                If mvarFluidObj.PhysicalPropertyIsDisplayed(8) Then NumDataCols = NumDataCols + 10
+                If mvarFluidObj.PhysicalPropertyIsDisplayed(9) Then NumDataCols = NumDataCols + 10
 
             ' Phase change counts flags 6 and 7 in place of 2 and 3, and never counts the two
             ' table flags, so no table columns are built in this mode.
             Case CFluid.independentVariableTypeEnum.independentVariablePhaseChange
                 NumDataCols = 1
-                If mvarFluidObj(0) Then NumDataCols = NumDataCols + 1
-                If mvarFluidObj(1) Then NumDataCols = NumDataCols + 1
-                If mvarFluidObj(6) Then NumDataCols = NumDataCols + 1
-                If mvarFluidObj(7) Then NumDataCols = NumDataCols + 1
-                If mvarFluidObj(4) Then NumDataCols = NumDataCols + 1
-                If mvarFluidObj(5) Then NumDataCols = NumDataCols + 1
+                If mvarFluidObj.PhysicalPropertyIsDisplayed(0) Then NumDataCols = NumDataCols + 1
+                If mvarFluidObj.PhysicalPropertyIsDisplayed(1) Then NumDataCols = NumDataCols + 1
+                If mvarFluidObj.PhysicalPropertyIsDisplayed(6) Then NumDataCols = NumDataCols + 1
+                If mvarFluidObj.PhysicalPropertyIsDisplayed(7) Then NumDataCols = NumDataCols + 1
+                If mvarFluidObj.PhysicalPropertyIsDisplayed(4) Then NumDataCols = NumDataCols + 1
+                If mvarFluidObj.PhysicalPropertyIsDisplayed(5) Then NumDataCols = NumDataCols + 1
 
         End Select
 
@@ -78,7 +78,7 @@ Partial Friend Class CurveFitConfigurationForm
                     j = j + 1
                     ColDataType(j) = colDataTypeEnum.colDataTypeTemperature
                     ColEditType(j) = colEditTypeEnum.colEditYes
-                    ColUnitFamily(j) = GlobalMod.unitsFamilyEnums.unitsFamilyTemperature
+                    ColUnitFamily(j) = TEMPERATURE_UNITS
                     ColDependantType(j) = colDependantTypeEnum.colIndependantX
                     ColYRawDataIndex(j) = 0
                     ColPropertyObjIndex(j) = -1
@@ -88,7 +88,7 @@ Partial Friend Class CurveFitConfigurationForm
                     j = j + 1
                     ColDataType(j) = colDataTypeEnum.colDataTypeSolidRatio
                     ColEditType(j) = colEditTypeEnum.colEditYes
-                    ColUnitFamily(j) = GlobalMod.unitsFamilyEnums.unitsNone
+                    ColUnitFamily(j) = NO_UNITS
                     ColDependantType(j) = colDependantTypeEnum.colIndependantX
                     ColYRawDataIndex(j) = 0
                     ColPropertyObjIndex(j) = -1
@@ -96,11 +96,11 @@ Partial Friend Class CurveFitConfigurationForm
                 End If
 
                 'Col#2
-                If mvarFluidObj(0) Then
+                If mvarFluidObj.PhysicalPropertyIsDisplayed(0) Then
                     j = j + 1
                     ColDataType(j) = colDataTypeEnum.colDataTypeDensity
                     ColEditType(j) = colEditTypeEnum.colEditYes
-                    ColUnitFamily(j) = GlobalMod.unitsFamilyEnums.unitsFamilyDensity
+                    ColUnitFamily(j) = DENSITY_UNITS
                     ColDependantType(j) = colDependantTypeEnum.colDependantY
                     ColYRawDataIndex(j) = 1
                     ColPropertyObjIndex(j) = 0
@@ -108,11 +108,11 @@ Partial Friend Class CurveFitConfigurationForm
                 End If
 
                 'Col#3
-                If mvarFluidObj(1) Then
+                If mvarFluidObj.PhysicalPropertyIsDisplayed(1) Then
                     j = j + 1
                     ColDataType(j) = colDataTypeEnum.colDataTypeViscosity
                     ColEditType(j) = colEditTypeEnum.colEditYes
-                    ColUnitFamily(j) = GlobalMod.unitsFamilyEnums.unitsFamilyViscosity
+                    ColUnitFamily(j) = VISCOSITY_UNITS
                     ColDependantType(j) = colDependantTypeEnum.colDependantY
                     ColYRawDataIndex(j) = 2
                     ColPropertyObjIndex(j) = 1
@@ -120,11 +120,11 @@ Partial Friend Class CurveFitConfigurationForm
                 End If
 
                 'Col#4
-                If mvarFluidObj(2) Then
+                If mvarFluidObj.PhysicalPropertyIsDisplayed(2) Then
                     j = j + 1
                     ColDataType(j) = colDataTypeEnum.colDataTypeSpecificHeat
                     ColEditType(j) = colEditTypeEnum.colEditYes
-                    ColUnitFamily(j) = GlobalMod.unitsFamilyEnums.unitsFamilySpecificHeat
+                    ColUnitFamily(j) = SPECIFICHEAT_UNITS
                     ColDependantType(j) = colDependantTypeEnum.colDependantY
                     ColYRawDataIndex(j) = 3
                     ColPropertyObjIndex(j) = 2
@@ -133,11 +133,11 @@ Partial Friend Class CurveFitConfigurationForm
 
 
                 'Col#5
-                If mvarFluidObj(3) Then
+                If mvarFluidObj.PhysicalPropertyIsDisplayed(3) Then
                     j = j + 1
                     ColDataType(j) = colDataTypeEnum.colDataTypeThermalConductivity
                     ColEditType(j) = colEditTypeEnum.colEditOptional
-                    ColUnitFamily(j) = GlobalMod.unitsFamilyEnums.unitsFamilyThermalConductivity
+                    ColUnitFamily(j) = CONDUCTIVITY_UNITS
                     ColDependantType(j) = colDependantTypeEnum.colDependantY
                     ColYRawDataIndex(j) = 4
                     ColPropertyObjIndex(j) = 3
@@ -145,11 +145,11 @@ Partial Friend Class CurveFitConfigurationForm
                 End If
 
                 'Col#6
-                If mvarFluidObj(4) Then
+                If mvarFluidObj.PhysicalPropertyIsDisplayed(4) Then
                     j = j + 1
                     ColDataType(j) = colDataTypeEnum.colDataTypeVaporPressure
                     ColEditType(j) = colEditTypeEnum.colEditOptional
-                    ColUnitFamily(j) = GlobalMod.unitsFamilyEnums.unitsFamilyPressure
+                    ColUnitFamily(j) = PRESSURE_UNITS
                     ColDependantType(j) = colDependantTypeEnum.colDependantY
                     ColYRawDataIndex(j) = 5
                     ColPropertyObjIndex(j) = 4
@@ -157,11 +157,11 @@ Partial Friend Class CurveFitConfigurationForm
                 End If
 
                 'Col#7
-                If mvarFluidObj(5) Then
+                If mvarFluidObj.PhysicalPropertyIsDisplayed(5) Then
                     j = j + 1
                     ColDataType(j) = colDataTypeEnum.colDataTypeBulkModulus
                     ColEditType(j) = colEditTypeEnum.colEditYes
-                    ColUnitFamily(j) = GlobalMod.unitsFamilyEnums.unitsFamilyModulusOfElasticity
+                    ColUnitFamily(j) = PRESSURE_ABS_UNITS
                     ColDependantType(j) = colDependantTypeEnum.colDependantY
                     ColYRawDataIndex(j) = 6
                     ColPropertyObjIndex(j) = 5
@@ -171,14 +171,14 @@ Partial Friend Class CurveFitConfigurationForm
                 ' A value of zero means no enthalpy table columns. A nonzero value is what adds
                 ' the combined enthalpy chart further down.
                 FirstEnthalpyCol = 0
-                If mvarFluidObj(8) Then
+                If mvarFluidObj.PhysicalPropertyIsDisplayed(8) Then
                     For i = 1 To 10
                         'Col# on Grid
                         j = j + 1
                         If i = 1 Then FirstEnthalpyCol = j
                         ColDataType(j) = colDataTypeEnum.colDataTypeEnthalpyTable
                         ColEditType(j) = colEditTypeEnum.colEditOptional
-                        ColUnitFamily(j) = unitsFamilyEnums.unitsFamilyEnthalpy
+                        ColUnitFamily(j) = ENTHALPY_UNITS
                         ColDependantType(j) = colDependantTypeEnum.colDependantY
                         ' Grid table column i maps to raw data column
                         ' GetEnthalpyTableRawDataFirstCol + i - 1.
@@ -189,14 +189,14 @@ Partial Friend Class CurveFitConfigurationForm
                 End If
 
                 FirstDensityCol = 0
-                If mvarFluidObj(9) Then
+                If mvarFluidObj.PhysicalPropertyIsDisplayed(9) Then
                     For i = 1 To 10
                         'Col# on Grid
                         j = j + 1
                         If i = 1 Then FirstDensityCol = j
                         ColDataType(j) = colDataTypeEnum.colDataTypeDensityTable
                         ColEditType(j) = colEditTypeEnum.colEditOptional
-                        ColUnitFamily(j) = GlobalMod.unitsFamilyEnums.unitsFamilyDensity
+                        ColUnitFamily(j) = DENSITY_UNITS
                         ColDependantType(j) = colDependantTypeEnum.colDependantY
                         ColYRawDataIndex(j) = mvarFluidObj.GetDensityTableRawDataFirstCol + i - 1
                         ColPropertyObjIndex(j) = 9
@@ -210,18 +210,18 @@ Partial Friend Class CurveFitConfigurationForm
                 j = j + 1
                 ColDataType(j) = colDataTypeEnum.colDataTypeSolidRatio
                 ColEditType(j) = colEditTypeEnum.colEditYes
-                ColUnitFamily(j) = GlobalMod.unitsFamilyEnums.unitsNone
+                ColUnitFamily(j) = NO_UNITS
                 ColDependantType(j) = colDependantTypeEnum.colIndependantX
                 ColYRawDataIndex(j) = 0
                 ColPropertyObjIndex(j) = -1
                 ColFastChart(j) = False
 
                 'Col#2
-                If mvarFluidObj(0) Then
+                If mvarFluidObj.PhysicalPropertyIsDisplayed(0) Then
                     j = j + 1
                     ColDataType(j) = colDataTypeEnum.colDataTypeDensity
                     ColEditType(j) = colEditTypeEnum.colEditYes
-                    ColUnitFamily(j) = GlobalMod.unitsFamilyEnums.unitsFamilyDensity
+                    ColUnitFamily(j) = DENSITY_UNITS
                     ColDependantType(j) = colDependantTypeEnum.colDependantY
                     ColYRawDataIndex(j) = 1
                     ColPropertyObjIndex(j) = 0
@@ -230,11 +230,11 @@ Partial Friend Class CurveFitConfigurationForm
 
 
                 'Col#3
-                If mvarFluidObj(1) Then
+                If mvarFluidObj.PhysicalPropertyIsDisplayed(1) Then
                     j = j + 1
                     ColDataType(j) = colDataTypeEnum.colDataTypeViscosity
                     ColEditType(j) = colEditTypeEnum.colEditYes
-                    ColUnitFamily(j) = GlobalMod.unitsFamilyEnums.unitsFamilyViscosity
+                    ColUnitFamily(j) = VISCOSITY_UNITS
                     ColDependantType(j) = colDependantTypeEnum.colDependantY
                     ColYRawDataIndex(j) = 2
                     ColPropertyObjIndex(j) = 1
@@ -242,11 +242,11 @@ Partial Friend Class CurveFitConfigurationForm
                 End If
 
                 'Col#4
-                If mvarFluidObj(6) Then
+                If mvarFluidObj.PhysicalPropertyIsDisplayed(6) Then
                     j = j + 1
                     ColDataType(j) = colDataTypeEnum.colDataTypeRidityCoeff
                     ColEditType(j) = colEditTypeEnum.colEditYes
-                    ColUnitFamily(j) = GlobalMod.unitsFamilyEnums.unitsFamilyViscosity
+                    ColUnitFamily(j) = VISCOSITY_UNITS
                     ColDependantType(j) = colDependantTypeEnum.colDependantY
                     ' Ridity coefficient and yield stress reuse raw data indexes 3 and 4, which
                     ' hold specific heat and thermal conductivity in the Temperature and
@@ -258,11 +258,11 @@ Partial Friend Class CurveFitConfigurationForm
 
 
                 'Col#5
-                If mvarFluidObj(7) Then
+                If mvarFluidObj.PhysicalPropertyIsDisplayed(7) Then
                     j = j + 1
                     ColDataType(j) = colDataTypeEnum.colDataTypeYieldStress
                     ColEditType(j) = colEditTypeEnum.colEditYes
-                    ColUnitFamily(j) = GlobalMod.unitsFamilyEnums.unitsFamilyModulusOfElasticity
+                    ColUnitFamily(j) = PRESSURE_ABS_UNITS
                     ColDependantType(j) = colDependantTypeEnum.colDependantY
                     ColYRawDataIndex(j) = 4
                     ColPropertyObjIndex(j) = 7
@@ -270,11 +270,11 @@ Partial Friend Class CurveFitConfigurationForm
                 End If
 
                 'Col#6
-                If mvarFluidObj(4) Then
+                If mvarFluidObj.PhysicalPropertyIsDisplayed(4) Then
                     j = j + 1
                     ColDataType(j) = colDataTypeEnum.colDataTypeVaporPressure
                     ColEditType(j) = colEditTypeEnum.colEditOptional
-                    ColUnitFamily(j) = GlobalMod.unitsFamilyEnums.unitsFamilyPressure
+                    ColUnitFamily(j) = PRESSURE_UNITS
                     ColDependantType(j) = colDependantTypeEnum.colDependantY
                     ColYRawDataIndex(j) = 5
                     ColPropertyObjIndex(j) = 4
@@ -283,11 +283,11 @@ Partial Friend Class CurveFitConfigurationForm
 
 
                 'Col#7
-                If mvarFluidObj(5) Then
+                If mvarFluidObj.PhysicalPropertyIsDisplayed(5) Then
                     j = j + 1
                     ColDataType(j) = colDataTypeEnum.colDataTypeBulkModulus
                     ColEditType(j) = colEditTypeEnum.colEditYes
-                    ColUnitFamily(j) = GlobalMod.unitsFamilyEnums.unitsFamilyModulusOfElasticity
+                    ColUnitFamily(j) = PRESSURE_ABS_UNITS
                     ColDependantType(j) = colDependantTypeEnum.colDependantY
                     ColYRawDataIndex(j) = 6
                     ColPropertyObjIndex(j) = 5
@@ -467,7 +467,7 @@ Partial Friend Class CurveFitConfigurationForm
                                 ' col, one curve per column. Copying stops at the first column
                                 ' with no data, so curves after an empty column are not
                                 ' transferred.
-                                If j = GlobalMod.fluidPropertyTypeEnum.fluidpropEnthalpyTable Or j = GlobalMod.fluidPropertyTypeEnum.fluidpropDensityTable Then
+                                If j = GlobalMod.fluidPropertyTypeEnum.fluidPropertyEnthalpy Or j = GlobalMod.fluidPropertyTypeEnum.fluidPropertyDensityTable Then
                                     For z = 0 To 9
                                         If DataExistsForColumn(col + z, 0) Then
                                             For k = 0 To 4
@@ -494,7 +494,7 @@ Partial Friend Class CurveFitConfigurationForm
 
 
                             ' Interpolation stores no constants.
-                            Case GlobalMod.curvefittypeEnums.curvefittypeInterpolate
+                            Case GlobalMod.curvefittypeEnums.curvefittypeXYInterpolation
                                 .NumCurveFitConsts(j, -1) = 0
                         End Select
                     End If

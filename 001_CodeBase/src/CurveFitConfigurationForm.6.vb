@@ -370,7 +370,7 @@ Partial Friend Class CurveFitConfigurationForm
 
                     For Col = 1 To NumDataCols
                         If ColPropertyObjIndex(Col) >= 0 Then
-                            If mvarFluidObj(ColPropertyObjIndex(Col)) And mvarFluidObj.PhysicalPropertyIsPolynomial(ColPropertyObjIndex(Col)) = True Then
+                            If mvarFluidObj.PhysicalPropertyIsDisplayed(ColPropertyObjIndex(Col)) And mvarFluidObj.PhysicalPropertyIsPolynomial(ColPropertyObjIndex(Col)) = True Then
                                 .FixedAlignment(Col) = AlignmentSettings.flexAlignCenterBottom
                                 .ColAlignment(Col) = AlignmentSettings.flexAlignRightBottom
                                 ColDataTypeString = GetColDataTypeStringForCol(Col, True)

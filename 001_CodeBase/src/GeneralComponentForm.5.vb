@@ -119,7 +119,7 @@ Partial Friend Class GeneralComponentForm
 		JGenComp.LossType = GetOption(FRM_LossModel, -1)
 		' For these two models the typed loss is not read, and LossValueUser is stored as zero.
 		Select Case JGenComp.LossType
-			Case specwinLossModelEnum.specwinLossModelResistanceCurve
+			Case 3 ' the resistance curve (its option's Tag)
 				JGenComp.LossValueUser = 0.0#
 			Case specwinLossModelEnum.specwinLossModelNRDirectLookup
 				JGenComp.LossValueUser = 0.0#

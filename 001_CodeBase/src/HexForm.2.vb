@@ -780,4 +780,463 @@ Partial Friend Class HexForm
     End Sub
 
 
+
+    ' Text the friction and material controls share with the stored tube data.
+    Private Const CSTR_None As String = "None"
+    Private Const CSTR_UserSpecified As String = "(User Specified)"
+    Private Const CSTR_SteelANSI As String = "Steel - ANSI"
+    Private Const CSTR_StandardPipe As String = "STD"
+
+    ' The friction types of CMB_FrictionType and of the pipe database's friction models (the
+    ' numbers GetRoughText names): the absolute roughness takes length units and the resistance
+    ' s2/ft5 units; the others take a value with no units.
+    Private Enum RoughType
+        rough_ft = 0
+        roughRelative = 1
+        roughHazenWilliams = 3
+        roughFrictionFactor = 4
+        roughs2ft5 = 10
+    End Enum
+
+    ''' <summary>
+    ''' Sets up the form for the junction CurrentJctIndex (0: the global edit or custom junction
+    ''' in JctObj(0)): copies the junction into FormJctObj, fills the lists and loads the data.
+    ''' </summary>
+    Private Sub New_JctLoad()
+        Dim Index As Integer
+
+        If EXE_Mode Then On Error Resume Next
+
+        BTN_Cancel.Enabled = True
+        ' ToggleHighlightTwice does nothing while LoadFlag is set.
+        LoadFlag = True
+
+        If CurrentJctIndex = 0 Then
+            If FormUsage = specwinUsageEnum.specwinUsageCustomJctReview Then
+                FormJctObj.CopyMeFrom(JctObj(0), 1)
+            Else
+                With FormJctObj
+                    .IconIndex = JctObj(0).IconIndex
+                    .IconRotation = JctObj(0).IconRotation
+                End With
+            End If
+        Else
+            Index = JctObj(CurrentJctIndex).SetConnectedPipes(True)
+            FormJctObj.CopyMeFrom(JctObj(CurrentJctIndex), 1)
+            TXT_JctNumber.Text = ToSTR(FormJctObj.Number)
+            FormJctObj.JctIndex = CurrentJctIndex
+            FormJctObj.SpecificJunctionType.ParentJctIndex = -CurrentJctIndex
+        End If
+
+        LoadCustomData(CMB_CustomList, FormJctObj.JctType)
+        LoadJctsIntoCombo(CMB_SameAs, FormJctObj.JctType, False, FormJctObj.Number, False, False, True, False)
+
+        'For parent scenarios, add this junction's parent data to the combo
+        If CurrentJctIndex > 0 Then
+            Index = ScenarioMgr.FindParentArrayIndex(1, JctObj(CurrentJctIndex).Number)
+            If Index > 0 Then
+                CMB_SameAs.AFTListInsert(0, "Parent Junction Data", Index)
+                CMB_SameAs.SelectedIndex = -1
+            End If
+        End If
+
+        Load_HexData()
+
+        If (FormUsage = specwinUsageEnum.specwinUsageDataReview) Or (FormUsage = specwinUsageEnum.specwinUsageCustomJctReview) Then
+            SetupReadOnly()
+        ElseIf ScenarioMgr.ActiveScenario.ReadOnlyScenarioFlag > 0 Then
+            SetupReadOnly()
+        ElseIf FormUsage = specwinUsageEnum.specwinUsageNormalNoJump Then
+            BTN_Jump.Enabled = False
+        End If
+
+        LoadFlag = False
+
+        'insert the soft highlighting when first loading a form
+        If HighlightOn = True Then Call ToggleHighlightTwice()
+
+    End Sub
+
+    ''' <summary>
+    ''' Fills the controls from FormJctObj: the common junction data, the heat exchanger type and
+    ''' its thermal value (HeatRate holds the heat rate, the controlled temperature or the rise the
+    ''' type names), the secondary fluid, the loss model, the base area, the tube data, the sizing
+    ''' option, the design alerts and the curve grids.
+    ''' </summary>
+    Private Sub Load_HexData()
+        Dim HexObj As CJctHeatExch
+        Dim Index As Integer
+        Dim Found As Boolean
+        Dim HexTypeValue As Integer
+        Dim Row As Integer
+
+        If EXE_Mode Then On Error Resume Next
+
+        SetupJctName(Me)
+        HexObj = FormJctObj.JHeatExch
+
+        OriginalCustomData = ""
+        If Not EmptyString(FormJctObj.CustomName) Then OriginalCustomData = HexObj.BuildJctTypeData(True)
+
+        ' Unit lists
+        LoadUnitsInControl(CMB_ThermalUnits_FlowRate, MASSFLOWRATE_UNITS)
+        LoadUnitsInControl(CMB_ThermalUnits_SpecificHeat, SPECIFICHEAT_UNITS)
+        LoadUnitsInControl(CMB_ThermalUnits_InletTemperature, TEMPERATURE_UNITS)
+        LoadUnitsInControl(CMB_ThermalUnits_OverallHeatTransfer, CONVECTCOEFF_UNITS)
+        LoadUnitsInControl(CMB_ThermalUnits_HeatTransferArea, AREA_UNITS)
+        LoadUnitsInControl(CMB_ThermalUnits_HeatFlowIn, HEATRATE_UNITS)
+        LoadUnitsInControl(CMB_ThermalUnits_ControlledOutletTemperature, TEMPERATURE_UNITS)
+        LoadUnitsInControl(CMB_LengthUnits, LENGTH_UNITS)
+        LoadUnitsInControl(CMB_InnerDiameterUnits, DIAMETER_UNITS)
+        LoadUnitsInControl(CMB_MultiplierDiameterUnits, DIAMETER_UNITS)
+        LoadPipeMaterialsIntoList(CMB_Material, True)
+
+        With HexObj
+            ' Heat exchanger type; its handler sets which thermal boxes apply.
+            CMB_HeatExchangerType.BindStart()
+            For HexTypeValue = 0 To HexEnum.HexLast
+                CMB_HeatExchangerType.AFTListAdd(HeatExchTypeText(HexTypeValue), HexTypeValue)
+            Next HexTypeValue
+            CMB_HeatExchangerType.BindEnd()
+            CMB_HeatExchangerType.SelectedIndex = CMB_HeatExchangerType.AFTListGetIndex(.HexType)
+
+            TXT_Thermal_HeatFlowIn.Text = ""
+            TXT_Thermal_ControlledOutletTemperature.Text = ""
+            If UnitsExist(.HeatRateUnits) Then
+                Select Case .HexType
+                    Case HexEnum.HexHeatInConstant
+                        Found = Change_ComboBox_ListIndex(CMB_ThermalUnits_HeatFlowIn, .HeatRateUnits, False, False, False)
+                        If Found Then TXT_Thermal_HeatFlowIn.Text = ToSTR(.HeatRate)
+                    Case HexEnum.HexControlledDischargeTempStatic, HexEnum.HexControlledDischargeTempStag, HexEnum.HexTemperatureStagRise, HexEnum.HexEnthalpyStagRise
+                        Found = Change_ComboBox_ListIndex(CMB_ThermalUnits_ControlledOutletTemperature, .HeatRateUnits, False, False, False)
+                        If Found Then TXT_Thermal_ControlledOutletTemperature.Text = ToSTR(.HeatRate)
+                End Select
+            End If
+
+            ' A value shows only beside the units it was stored in.
+            TXT_Thermal_FlowRate.Text = ""
+            If UnitsExist(.SecondFlowRateUnits) Then
+                If Change_ComboBox_ListIndex(CMB_ThermalUnits_FlowRate, .SecondFlowRateUnits, False, False, False) Then TXT_Thermal_FlowRate.Text = ToSTR(.SecondFlowRate)
+            End If
+            TXT_Thermal_SpecificHeat.Text = ""
+            If UnitsExist(.SecondSpecificHeatUnits) Then
+                If Change_ComboBox_ListIndex(CMB_ThermalUnits_SpecificHeat, .SecondSpecificHeatUnits, False, False, False) Then TXT_Thermal_SpecificHeat.Text = ToSTR(.SecondSpecificHeat)
+            End If
+            TXT_Thermal_InletTemperature.Text = ""
+            If UnitsExist(.SecondInletTempUnits) Then
+                If Change_ComboBox_ListIndex(CMB_ThermalUnits_InletTemperature, .SecondInletTempUnits, False, False, False) Then TXT_Thermal_InletTemperature.Text = ToSTR(.SecondInletTemp)
+            End If
+            TXT_Thermal_HeatTransferArea.Text = ""
+            If UnitsExist(.SecondAreaUnits) Then
+                If Change_ComboBox_ListIndex(CMB_ThermalUnits_HeatTransferArea, .SecondAreaUnits, False, False, False) Then TXT_Thermal_HeatTransferArea.Text = ToSTR(.SecondArea)
+            End If
+            TXT_Thermal_OverallHeatTransfer.Text = ""
+            If UnitsExist(.SecondConvCoefficientUnits) Then
+                If Change_ComboBox_ListIndex(CMB_ThermalUnits_OverallHeatTransfer, .SecondConvCoefficientUnits, False, False, False) Then TXT_Thermal_OverallHeatTransfer.Text = ToSTR(.SecondConvCoefficient)
+            End If
+
+            ' The secondary side linked to another heat exchanger (by its number).
+            CMB_HeatTransferSecondary.BindStart()
+            For Index = 1 To MaxJctIndex
+                If Index <> CurrentJctIndex And JctObj(Index).JctType = FormJctObj.JctType Then
+                    CMB_HeatTransferSecondary.AFTListAdd(ToSTR(JctObj(Index).Number) & " " & JctObj(Index).Name, JctObj(Index).Number)
+                End If
+            Next Index
+            CMB_HeatTransferSecondary.BindEnd()
+            If .LinkThermalToHexNumber > 0 Then
+                CHK_HeatTransferSecondary.CheckState = CheckState.Checked
+                CMB_HeatTransferSecondary.SelectedIndex = CMB_HeatTransferSecondary.AFTListGetIndex(.LinkThermalToHexNumber)
+            Else
+                CHK_HeatTransferSecondary.CheckState = CheckState.Unchecked
+            End If
+
+            If .DesignFactorHeatTransfer > 0 Then
+                TXT_DesignFactorHeatTransfer.Text = ToSTR(.DesignFactorHeatTransfer)
+            Else
+                TXT_DesignFactorHeatTransfer.Text = "1"
+            End If
+
+            ' Loss model: LossType holds the option's Tag (1 K constant, 3 resistance curve, 4 tube
+            ' configuration); 0 (no loss given) shows the K constant with an empty box.
+            ClearOptions(FRM_LossModel)
+            TXT_Loss.Text = ""
+            Select Case .LossType
+                Case 3
+                    OPT_Loss_ResistanceCurve.Checked = True
+                Case 4
+                    OPT_Loss_TubeConfiguration.Checked = True
+                Case Else
+                    OPT_Loss_KConstant.Checked = True
+                    If .LossType = 1 And .LossValueUser >= 0 Then TXT_Loss.Text = ToSTR(.LossValueUser)
+            End Select
+
+            ' Base area
+            LoadUserBaseAreaTypes(CMB_BaseAreaType, .BaseAreaType, False)
+            TXT_UserBaseArea.Text = ""
+            If .BaseAreaType = BaseAreaTypeEnum.baseareaUserArea Or .BaseAreaType = BaseAreaTypeEnum.baseareaUserDiameter Then
+                If UnitsExist(.BaseAreaUnits) Then
+                    If Change_ComboBox_ListIndex(CMB_UserBaseAreaUnits, .BaseAreaUnits, False, False, False) Then TXT_UserBaseArea.Text = ToSTR(.BaseAreaValue)
+                End If
+            End If
+
+            ' Loss multipliers
+            Found = Change_ComboBox_ListIndex(CMB_MultiplierDiameterUnits, .LossMultipliers.XUnits, False, False, False)
+            With .LossMultipliers
+                ResetMaxGridRowsOnDataLoad(GRD_LossMultiplier, .NumDataPoints, 1)
+                For Row = 1 To .NumDataPoints
+                    GRD_LossMultiplier.set_TextMatrix(Row, 1, ToSTR(.XValue(Row)))
+                    If .YValue(Row, 1) > GetSpecialOutputFlags(0, True) Then
+                        GRD_LossMultiplier.set_TextMatrix(Row, 2, ToSTR(.YValue(Row, 1)))
+                    Else
+                        GRD_LossMultiplier.set_TextMatrix(Row, 2, "")
+                    End If
+                    If .NumYGroups > 1 And GRD_LossMultiplier.Cols > 3 Then
+                        If .YValue(Row, 2) > GetSpecialOutputFlags(0, True) Then
+                            GRD_LossMultiplier.set_TextMatrix(Row, 3, ToSTR(.YValue(Row, 2)))
+                        Else
+                            GRD_LossMultiplier.set_TextMatrix(Row, 3, "")
+                        End If
+                    End If
+                Next Row
+            End With
+
+            ' Sizing
+            ClearOptions(FRM_Sizing)
+            Select Case .OptimizeFlag
+                Case 0
+                    OPT_IncludeCost_DoNotInclude.Checked = True
+                Case 2
+                    OPT_IncludeCost_CostReportOnly.Checked = True
+                Case 3
+                    If IsAutomatedSizingUsedAny = True Then
+                        OPT_IncludeCost_All.Checked = True
+                    Else
+                        OPT_IncludeCost_CostReportOnly.Checked = True
+                    End If
+            End Select
+        End With
+        FillJctCostInfo(LST_CostsInfo, FormJctObj)
+
+        ' Tube material, size, type, friction and the tube counts.
+        LoadTubeData()
+
+        ' Design alerts
+        With FormJctObj
+            NumSaveDAIDs = .NumDesignAlerts
+            ReDim SaveDAIDs(NumSaveDAIDs)
+            For Index = 1 To .NumDesignAlerts
+                SaveDAIDs(Index) = .DesignAlertSetID(Index)
+            Next Index
+            DesignAlertMgr.FillDesignAlertCheckedList(LST_DesignAlerts, 1, False)
+            For Index = 1 To .NumDesignAlerts
+                Row = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, .DesignAlertSetID(Index))
+                If Row >= 0 Then LST_DesignAlerts.SetItemChecked(Row, True)
+            Next Index
+        End With
+
+        'Load the other common Junction tabs
+        LoadCommonJctData(Me)
+
+        ' The loss and heat rate curves.
+        DisplaySpecWinCurveData(Me, FormJctObj, 0)
+        DisplaySpecWinHeatRateCurveData()
+
+        SetBaseAreaOnSpecWindow(Me)
+        CheckOptionalDataOnTab()
+        CheckDesignAlertsOnTab()
+
+    End Sub
+
+    ''' <summary>
+    ''' Stores the controls in FormJctObj, the reverse of Load_HexData.
+    ''' </summary>
+    Private Sub Transfer_Hex_Data()
+        Dim HexObj As CJctHeatExch
+        Dim Row As Integer
+        Dim Multiplier As Single
+        Dim LossActual As Single
+        Dim li As AFTListItem
+
+        If EXE_Mode Then On Error Resume Next
+
+        Call XferCommonJctData(Me)
+
+        HexObj = FormJctObj.JHeatExch
+        With HexObj
+            If CMB_HeatExchangerType.SelectedIndex >= 0 Then .HexType = CMB_HeatExchangerType.AFTListSelectedValue
+
+            ' The value the type specifies, in HeatRate.
+            .HeatRate = 0
+            .HeatRateUnits = "None"
+            Select Case .HexType
+                Case HexEnum.HexHeatInConstant
+                    If Len(TXT_Thermal_HeatFlowIn.Text) > 0 Then
+                        .HeatRate = CSingle(TXT_Thermal_HeatFlowIn.Text, False, False)
+                        .HeatRateUnits = Trim(CMB_ThermalUnits_HeatFlowIn.Text)
+                    End If
+                Case HexEnum.HexControlledDischargeTempStatic, HexEnum.HexControlledDischargeTempStag, HexEnum.HexTemperatureStagRise, HexEnum.HexEnthalpyStagRise
+                    If Len(TXT_Thermal_ControlledOutletTemperature.Text) > 0 Then
+                        .HeatRate = CSingle(TXT_Thermal_ControlledOutletTemperature.Text, False, False)
+                        .HeatRateUnits = Trim(CMB_ThermalUnits_ControlledOutletTemperature.Text)
+                    End If
+            End Select
+
+            ' An empty box stores 0 with units "None".
+            If Len(TXT_Thermal_FlowRate.Text) > 0 Then
+                .SecondFlowRate = CSingle(TXT_Thermal_FlowRate.Text, False, False)
+                .SecondFlowRateUnits = Trim(CMB_ThermalUnits_FlowRate.Text)
+            Else
+                .SecondFlowRate = 0
+                .SecondFlowRateUnits = "None"
+            End If
+            If Len(TXT_Thermal_SpecificHeat.Text) > 0 Then
+                .SecondSpecificHeat = CSingle(TXT_Thermal_SpecificHeat.Text, False, False)
+                .SecondSpecificHeatUnits = Trim(CMB_ThermalUnits_SpecificHeat.Text)
+            Else
+                .SecondSpecificHeat = 0
+                .SecondSpecificHeatUnits = "None"
+            End If
+            If Len(TXT_Thermal_InletTemperature.Text) > 0 Then
+                .SecondInletTemp = CSingle(TXT_Thermal_InletTemperature.Text, False, False)
+                .SecondInletTempUnits = Trim(CMB_ThermalUnits_InletTemperature.Text)
+            Else
+                .SecondInletTemp = 0
+                .SecondInletTempUnits = "None"
+            End If
+            If Len(TXT_Thermal_HeatTransferArea.Text) > 0 Then
+                .SecondArea = CSingle(TXT_Thermal_HeatTransferArea.Text, False, False)
+                .SecondAreaUnits = Trim(CMB_ThermalUnits_HeatTransferArea.Text)
+            Else
+                .SecondArea = 0
+                .SecondAreaUnits = "None"
+            End If
+            If Len(TXT_Thermal_OverallHeatTransfer.Text) > 0 Then
+                .SecondConvCoefficient = CSingle(TXT_Thermal_OverallHeatTransfer.Text, False, False)
+                .SecondConvCoefficientUnits = Trim(CMB_ThermalUnits_OverallHeatTransfer.Text)
+            Else
+                .SecondConvCoefficient = 0
+                .SecondConvCoefficientUnits = "None"
+            End If
+
+            If CHK_HeatTransferSecondary.CheckState = CheckState.Checked And CMB_HeatTransferSecondary.SelectedIndex >= 0 Then
+                .LinkThermalToHexNumber = CMB_HeatTransferSecondary.AFTListSelectedValue
+            Else
+                .LinkThermalToHexNumber = 0
+            End If
+
+            If Len(TXT_DesignFactorHeatTransfer.Text) > 0 Then
+                .DesignFactorHeatTransfer = CSingle(TXT_DesignFactorHeatTransfer.Text, False, False)
+            Else
+                .DesignFactorHeatTransfer = 1
+            End If
+
+            ' Loss model (the option's Tag) and, for the K constant, its value; an empty box stores
+            ' loss type 0 (no loss given).
+            .LossType = GetOption(FRM_LossModel, 1)
+            If .LossType = 1 Then
+                If Len(TXT_Loss.Text) > 0 Then
+                    .LossValueUser = CSingle(TXT_Loss.Text, False, False)
+                Else
+                    .LossType = 0
+                    .LossValueUser = 0
+                End If
+            End If
+
+            ' Base area
+            .BaseAreaType = CMB_BaseAreaType.AFTListSelectedValue
+            If .BaseAreaType < 0 Then .BaseAreaType = BaseAreaTypeEnum.baseareaUpstream
+            If (.BaseAreaType = BaseAreaTypeEnum.baseareaUserArea Or .BaseAreaType = BaseAreaTypeEnum.baseareaUserDiameter) And Len(TXT_UserBaseArea.Text) > 0 Then
+                .BaseAreaValue = CSingle(TXT_UserBaseArea.Text, False, False)
+                .BaseAreaUnits = Trim(CMB_UserBaseAreaUnits.Text)
+            Else
+                .BaseAreaValue = 0
+                .BaseAreaUnits = "None"
+            End If
+
+            ' Loss multipliers: rebuilt from the grid rows with a numeric diameter.
+            .ClearAllLossMultipliers(False)
+            .LossMultipliers.XUnits = Trim(CMB_MultiplierDiameterUnits.Text)
+            For Row = 1 To GRD_LossMultiplier.Rows - 1
+                If IsNumeric(GRD_LossMultiplier.get_TextMatrix(Row, 1)) Then
+                    If IsNumeric(GRD_LossMultiplier.get_TextMatrix(Row, 2)) Then
+                        Multiplier = CSingle(GRD_LossMultiplier.get_TextMatrix(Row, 2), False, False)
+                    Else
+                        Multiplier = GetSpecialOutputFlags(3, False)
+                    End If
+                    If GRD_LossMultiplier.Cols > 3 AndAlso IsNumeric(GRD_LossMultiplier.get_TextMatrix(Row, 3)) Then
+                        LossActual = CSingle(GRD_LossMultiplier.get_TextMatrix(Row, 3), False, False)
+                    Else
+                        LossActual = GetSpecialOutputFlags(3, False)
+                    End If
+                    .AddLossMultiplier(CSingle(GRD_LossMultiplier.get_TextMatrix(Row, 1), False, False), Multiplier, LossActual)
+                End If
+            Next Row
+        End With
+
+        ' Tube data and sizing
+        TransferTubeData()
+        TransferOptimizationData()
+
+        With FormJctObj
+            ' Alerts are rebuilt from the checked items, so unchecking an item removes that alert.
+            .ClearAllDesignAlerts()
+            For Each li In LST_DesignAlerts.CheckedItems
+                .AddDesignAlert(li.Value, 2, objtypesEnum.objtypeJct)
+            Next li
+        End With
+
+    End Sub
+
+    ''' <summary>
+    ''' Checks the entries and stores the form in the junction; False (the form stays open) when
+    ''' an entry is rejected, the junction number is taken or the user keeps the output.
+    ''' </summary>
+    Private Function UnloadJctData() As Boolean
+        If EXE_Mode Then On Error Resume Next
+
+        ' DataOnCloseOK checks the entries and the junction number (0 when all pass).
+        If DataOnCloseOK() <> 0 Then Return False
+
+        If FormUsage = specwinUsageEnum.specwinUsageNormal Then
+            If UserCancelCheck(False) Then Return False
+        End If
+
+        Call Transfer_Hex_Data()
+
+        ' Accepted raw data sets (the loss and the heat rate curves) go to the raw data manager.
+        If (TempRawDataObj IsNot Nothing) And TempRawDataOverwrite > 0 Then
+            COMPDATA.SetRawData(TempRawDataObj, TempRawDataOverwrite)
+            FormJctObj.RawDataFileName = TempRawDataObj.RefKey
+        End If
+        If (TempHeatRawDataObj IsNot Nothing) And TempHeatRawDataOverwrite > 0 Then
+            COMPDATA.SetRawData(TempHeatRawDataObj, TempHeatRawDataOverwrite)
+            FormJctObj.JHeatExch.HeatRateRawDataFileName = TempHeatRawDataObj.RefKey
+        End If
+
+        JctObj(CurrentJctIndex).CopyMeFrom(FormJctObj, 2)
+        If FormUsage = specwinUsageEnum.specwinUsageNormal Then DoFinalJctSpecXfer(CurrentJctIndex)
+
+        Return True
+    End Function
+
+    Private Sub UpdateStatusList()
+
+        If EXE_Mode Then On Error Resume Next
+
+        ' Controls are moved into the object first so the status list reflects unsaved edits.
+        Call Transfer_Hex_Data()
+        Call FormJctObj.ShowSpecWindowStatus(LST_Undefined)
+
+    End Sub
+
+    ''' <summary>
+    ''' Turns the highlighting off and on again (F2 twice), so it follows the controls just
+    ''' changed; not while the form loads.
+    ''' </summary>
+    Private Sub ToggleHighlightTwice()
+        If LoadFlag = False Then
+            HexForm_KeyDown(Me, New System.Windows.Forms.KeyEventArgs(System.Windows.Forms.Keys.F2))
+            HexForm_KeyDown(Me, New System.Windows.Forms.KeyEventArgs(System.Windows.Forms.Keys.F2))
+        End If
+    End Sub
 End Class

@@ -99,15 +99,15 @@ Partial Friend Class HexForm
                 Select Case CMB_BaseAreaType.AFTListSelectedValue()
                     ' These base types take no user value, so the value and units are cleared and
                     ' locked.
-                    Case BaseType.baseNone, BaseType.baseArea, BaseType.baseDiameter, BaseType.baseFlowThrough
+                    Case BaseAreaTypeEnum.baseareaUpstream, BaseAreaTypeEnum.baseareaUpstreamReduced, BaseAreaTypeEnum.baseareaDownstream, BaseAreaTypeEnum.baseareaDownstreamReduced
                         CMB_UserBaseAreaUnits.BindStart()
                         TXT_UserBaseArea.Text = ""
                         CMB_UserBaseAreaUnits.Enabled = False
                         Call CommonControls.EnableTextBox(TXT_UserBaseArea, False, True, False)
 
-                    ' baseCirc takes an area with area units; baseTubeDia below takes a diameter
-                    ' with diameter units.
-                    Case BaseType.baseCirc
+                    ' The user specified area takes area units; the user specified diameter below
+                    ' takes diameter units.
+                    Case BaseAreaTypeEnum.baseareaUserArea
                         CMB_UserBaseAreaUnits.Enabled = True
                         Call CommonControls.EnableTextBox(TXT_UserBaseArea, True, True, False)
                         Call UNITS.Load_Area_Units(CMB_UserBaseAreaUnits)
@@ -117,7 +117,7 @@ Partial Friend Class HexForm
                             End If
                         End With
 
-                    Case BaseType.baseTubeDia
+                    Case BaseAreaTypeEnum.baseareaUserDiameter
                         CMB_UserBaseAreaUnits.Enabled = True
                         Call CommonControls.EnableTextBox(TXT_UserBaseArea, True, True, False)
                         Call UNITS.Load_Diameter_Units(CMB_UserBaseAreaUnits)
@@ -199,7 +199,7 @@ Partial Friend Class HexForm
             Call CommonControls.EnableTextBox(TXT_Friction, False, False, False)
 
             'Convert database pipe roughness value to local user's preferred units
-            If PipeTypeObj.FrictionModel(DBID) = CDBVarTypes.roughLAC Then
+            If PipeTypeObj.FrictionModel(DBID) = RoughType.rough_ft Then
                 'convert LAC to preferred diameter units
                 Tval = PipeTypeObj.FrictionValue(DBID) * Convert_To_Feet(PipeTypeObj.FrictionValueUnits(DBID)) * Convert_From_Feet(ParameterData.PreferredUnits(UnitTypeEnum.unitsLength))
                 ' The stored value is scaled to feet and then to the preferred length unit. For
@@ -215,7 +215,7 @@ Partial Friend Class HexForm
                 End If
                 TXT_Friction.Text = CommonStrings.ToSTR(Tval)
 
-            ElseIf PipeTypeObj.FrictionModel(DBID) = CDBVarTypes.roughfnRe Then
+            ElseIf PipeTypeObj.FrictionModel(DBID) = RoughType.roughs2ft5 Then
                 'convert s2/ft5 to our preferred lambda units
                 Tval = PipeTypeObj.FrictionValue(DBID) * Convert_To_s2_ft5(PipeTypeObj.FrictionValueUnits(DBID)) * Convert_From_s2_ft5(ParameterData.PreferredUnits(UnitTypeEnum.unitsSpecialNoDim))
                 ' Same pattern as above, but scaled through s2/ft5 to the preferred special
@@ -285,7 +285,7 @@ Partial Friend Class HexForm
             .RoughnessUnits = Trim(CMB_FrictionUnits.Text())
 
             Select Case .RoughnessType
-                Case RoughType.roughLAC, RoughType.roughfnRe
+                Case RoughType.rough_ft, RoughType.roughs2ft5
                     ' For these two types, no value entered means no units are stored.
                     If Len(TXT_Friction.Text) = 0 Then
                         .RoughnessUnits = CSTR_None
@@ -332,7 +332,7 @@ Partial Friend Class HexForm
                     Call UNITS.Load_Resistance_Units(CMB_FrictionUnits)
                 End If
 
-            Case RoughType.roughfnV, RoughType.roughfnRe, RoughType.roughfnD
+            Case RoughType.roughRelative, RoughType.roughHazenWilliams, RoughType.roughFrictionFactor
                 TXT_Friction.Visible = True
                 If TXT_Friction.Text = "0" Then
                     TXT_Friction.Text = ""
@@ -348,11 +348,11 @@ Partial Friend Class HexForm
 
         CMB_FrictionUnits.BindEnd()
 
-        If HighlightOn = Highlight.highlightmode Then
+        If HighlightOn = True Then
             ToggleHighlightTwice()
         End If
 
-        If pindex <> RoughType.roughfnRe Then
+        If pindex <> RoughType.roughs2ft5 Then
             With TXT_Friction
                 If .Enabled And .Visible Then .Focus()
             End With
@@ -409,7 +409,7 @@ Partial Friend Class HexForm
             CMB_Size.BindEnd()
             CMB_Type.BindEnd()
 
-            If HighlightOn = Highlight.highlightmode Then
+            If HighlightOn = True Then
                 Call ToggleHighlightTwice()
             End If
             Exit Sub
@@ -445,7 +445,7 @@ Partial Friend Class HexForm
 
             CMB_InnerDiameterUnits.BindEnd()
 
-            If HighlightOn = Highlight.highlightmode Then
+            If HighlightOn = True Then
                 Call ToggleHighlightTwice()
             End If
 

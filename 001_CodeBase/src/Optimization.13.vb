@@ -216,7 +216,7 @@ Partial Module Optimization
 
                 ' For any goal seek method not handled below, the objective stays at 0.
                 Select Case GoalSeekMethod
-                    Case GlobalMod.optGoalSeekMethodEnum.optGoalSeekLeastSquaresValidation
+                    Case GoalSeekMethodEnum.GoalSeekMethodRelaxedGoalStrings
 
                         baseObjectiveValue = GSCBeta
                         If SetObjectiveScale Then
@@ -238,7 +238,7 @@ Partial Module Optimization
                         BestFeasibleContinuousObjective = CSng(Minimum(Abs(objective), Abs(BestFeasibleContinuousObjective)))
                         Exit Sub
 
-                    Case GlobalMod.optGoalSeekMethodEnum.optGoalSeekLeastSquaresAll  ' Default to not validation
+                    Case GoalSeekMethodEnum.GoalSeekMethodLeastSquares  ' Default to not validation
 
                         ' The objective is the sum of squared deviations over goals whose Apply
                         ' flag is set; the square root is taken after the loop.
@@ -388,7 +388,7 @@ Partial Module Optimization
                 ' *  - For the least squares validation case, set beta for the
                 ' *    next pass through the solver from the first design variable value.
                 ' ********************************************************************************
-                If GoalSeekMethod = GlobalMod.optGoalSeekMethodEnum.optGoalSeekLeastSquaresValidation Then GSCBeta = DesignVariableValue(1)
+                If GoalSeekMethod = GoalSeekMethodEnum.GoalSeekMethodRelaxedGoalStrings Then GSCBeta = DesignVariableValue(1)
 
                 ' *************************************************************************
                 ' *  Update variable values and indicate that the objects involved will be
@@ -429,7 +429,7 @@ Partial Module Optimization
                         With GSCManager.VariableObj(I)
 
                             Select Case .ObjectType
-                                Case GlobalMod.gscObjCommandEnum.gscObjCmdPipe
+                                Case GSCObjType.GSCObjTypePipe
 
                                     With PipeObj(P)
 
@@ -464,7 +464,7 @@ Partial Module Optimization
 
                                     End With
 
-                                Case GlobalMod.gscObjCommandEnum.gscObjCmdJunc_Boundary
+                                Case GSCObjType.GSCObjTypeBoundary
 
                                     With JctObj(K).JBranch
 
@@ -479,7 +479,7 @@ Partial Module Optimization
 
                                     End With
 
-                                Case GlobalMod.gscObjCommandEnum.gscObjCmdJunc_CheckValve
+                                Case GSCObjType.GSCObjTypeCheckValve
 
                                     With JctObj(K).JCheckValve
 
@@ -494,7 +494,7 @@ Partial Module Optimization
 
                                     End With
 
-                                Case GlobalMod.gscObjCommandEnum.gscObjCmdJunc_ControlValve
+                                Case GSCObjType.GSCObjTypeControlValve
 
                                     With JctObj(K).JControlValve
 
@@ -518,7 +518,7 @@ Partial Module Optimization
 
                                     End With
 
-                                Case GlobalMod.gscObjCommandEnum.gscObjCmdJunc_FlowKnown
+                                Case GSCObjType.GSCObjTypeFlowKnown
 
                                     With JctObj(K).JFlowKnown
 
@@ -533,7 +533,7 @@ Partial Module Optimization
 
                                     End With
 
-                                Case GlobalMod.gscObjCommandEnum.gscObjCmdJunc_GenericComp
+                                Case GSCObjType.GSCObjTypeGenComp
 
                                     With JctObj(K).JGenComp
 
@@ -548,7 +548,7 @@ Partial Module Optimization
 
                                     End With
 
-                                Case GlobalMod.gscObjCommandEnum.gscObjCmdJunc_HeatExch
+                                Case GSCObjType.GSCObjTypeHeatExch
 
                                     With JctObj(K).JHeatExch
 
@@ -613,7 +613,7 @@ Partial Module Optimization
 
                                     End With
 
-                                Case GlobalMod.gscObjCommandEnum.gscObjCmdJunc_Orifice
+                                Case GSCObjType.GSCObjTypeOrifice
 
                                     With JctObj(K).JOrifice
 
@@ -641,7 +641,7 @@ Partial Module Optimization
 
                                     End With
 
-                                Case GlobalMod.gscObjCommandEnum.gscObjCmdJunc_PressureKnown
+                                Case GSCObjType.GSCObjTypePressureKnown
 
                                     With JctObj(K).JPresKnown
 
@@ -656,7 +656,7 @@ Partial Module Optimization
 
                                     End With
 
-                                Case GlobalMod.gscObjCommandEnum.gscObjCmdJunc_Pump
+                                Case GSCObjType.GSCObjTypePump
 
                                     With JctObj(K).JPump
 
@@ -703,7 +703,7 @@ Partial Module Optimization
 
                                     End With
 
-                                Case GlobalMod.gscObjCommandEnum.gscObjCmdJunc_ReliefValve
+                                Case GSCObjType.GSCObjTypeReliefValve
 
                                     With JctObj(K).JReliefValve
 
@@ -718,7 +718,7 @@ Partial Module Optimization
 
                                     End With
 
-                                Case GlobalMod.gscObjCommandEnum.gscObjCmdJunc_Tank
+                                Case GSCObjType.GSCObjTypeTank
 
                                     With JctObj(K).JTank
 
@@ -733,7 +733,7 @@ Partial Module Optimization
 
                                     End With
 
-                                Case GlobalMod.gscObjCommandEnum.gscObjCmdJunc_Screen
+                                Case GSCObjType.GSCObjTypeScreen
 
                                     With JctObj(K).JScreen
 
@@ -750,7 +750,7 @@ Partial Module Optimization
 
                                     End With
 
-                                Case GlobalMod.gscObjCommandEnum.gscObjCmdJunc_Spray
+                                Case GSCObjType.GSCObjTypeSprayBd
 
                                     With JctObj(K).JSpray
 
@@ -767,7 +767,7 @@ Partial Module Optimization
 
                                     End With
 
-                                Case GlobalMod.gscObjCommandEnum.gscObjCmdJunc_ThreeWayValve
+                                Case GSCObjType.GSCObjTypeThreeWayValve
 
                                     With JctObj(K).JThreeWayValve
 
@@ -780,7 +780,7 @@ Partial Module Optimization
 
                                     End With
 
-                                Case GlobalMod.gscObjCommandEnum.gscObjCmdJunc_Valve
+                                Case GSCObjType.GSCObjTypeValve
 
                                     With JctObj(K).JValve
 
@@ -797,7 +797,7 @@ Partial Module Optimization
 
                                     End With
 
-                                Case GlobalMod.gscObjCommandEnum.gscObjCmdJunc_Venturi
+                                Case GSCObjType.GSCObjTypeVenturi
 
                                     With JctObj(K).JVenturi
 

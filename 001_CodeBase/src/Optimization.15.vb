@@ -369,7 +369,7 @@ Partial Module Optimization
 
         IGO = IGOTO
 
-        If NumDiscreteDesignVariables > 0 And OptimizationData.OptimizeLevel = optOptimizeLevelEnum.optLvlDiscrete Then 'Using discrete variables
+        If NumDiscreteDesignVariables > 0 And OptimizationData.OptimizeLevel = optlevelEnum.optlevelDiscrete Then 'Using discrete variables
 
             Select Case OptimizationData.Method
 

@@ -315,7 +315,7 @@ Partial Friend Class OrificeForm
 	                    ' The coefficient is range-checked only for these two loss models; other
 	                    ' models accept any number.
 	                    Select Case GetOption(FRM_LossModel, -1)
-	                        Case OptionTypeEnum.OPTION_SHAPES, OptionTypeEnum.OPTION_IDEL_CHIK
+	                        Case 0, 1 ' the Cd and K constant models (the options' Tags)
 	                            ' The header text of column 3 is used as the name in the message.
 	                            CheckParameterMagnitude(TXT_Check, (.TextMatrix(0, 3)), 0, MagnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0, MagnitudeValueTypeEnum.RESTRICTED_TO, BadMagnitude, False)
 	                    End Select

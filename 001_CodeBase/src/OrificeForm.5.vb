@@ -745,4 +745,26 @@ Restart:
         End If
 
     End Sub
+
+    ''' <summary>
+    ''' Checks the entries and stores the form in the junction; False (the form stays open) when
+    ''' an entry is rejected or the user keeps the output.
+    ''' </summary>
+    Private Function UnloadJctData() As Boolean
+
+        If EXE_Mode Then On Error Resume Next
+
+        ' DataOnCloseOK is -1 when every check passes (the junction number included).
+        If DataOnCloseOK() <> -1 Then Return False
+
+        If FormUsage = specwinUsageEnum.specwinUsageNormal Then
+            If UserCancelCheck(False) Then Return False
+        End If
+
+        Call Transfer_Orifice_Data()
+        JctObj(CurrentJctIndex).CopyMeFrom(FormJctObj, 2)
+        If FormUsage = specwinUsageEnum.specwinUsageNormal Then DoFinalJctSpecXfer(CurrentJctIndex)
+
+        Return True
+    End Function
 End Class

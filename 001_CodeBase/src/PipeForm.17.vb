@@ -39,7 +39,7 @@ Partial Friend Class PipeForm
                     EnableControlsInContainer(Me, FRM_Linking, False, False, True)
                 Case 1 'Optimization Being Used
                     EnableControlsInContainer(Me, FRM_Linking, True, False, True)
-                    If OptimizationData.DependentDesignCase = OptDependentDesignCase.NA Then
+                    If OptimizationData.DependentDesignCase = 0 Then ' no dependent design case
                         OPT_Linking_DependentDesignCase.Enabled = False
                         CMB_LinkDependentToPipe.Enabled = False
                         ' With no dependent design case, linking option 3 cannot stay selected, so
@@ -519,7 +519,7 @@ ExitFunction:
             ' With no insulation, only the units are reset to the preferred length units, and the
             ' grid row is left as it is.
             If CMB_InsulationType.SelectedIndex = CMB_InsulationType.AFTListGetIndex(0) Then 'none
-                ChangeFlag = Change_ComboBox_ListIndex(CMB_InsulationThicknessUnits, PreferredUnits(UnitsConversion.Specific_Length))
+                ChangeFlag = Change_ComboBox_ListIndex(CMB_InsulationThicknessUnits, ParameterData.PreferredUnits(LENGTH_UNITS))
             Else
                 .Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpChecked, 3, 1) = C1.Win.C1FlexGrid.Classic.CellCheckedSettings.flexChecked
                 ' The grid thickness units follow the insulation units, so column 4 keeps its
@@ -556,13 +556,13 @@ ExitFunction:
                                         GRD_HeatTransfer.TextMatrix(3, 3) = COMPDATA.PipeMaterialList(MaterialIndex).PipeSize(SizeIndex).PipeType(TypeIndex).InsulationDataSetDefault
                                     Else
                                         'There is no existing piping data so get user specified
-                                        GRD_HeatTransfer.TextMatrix(3, 2) = NewStringArray(0)
+                                        GRD_HeatTransfer.TextMatrix(3, 2) = KSourceText(0)
                                         GRD_HeatTransfer.TextMatrix(3, 3) = ""
                                     End If
                                 End If
                             Else
                                 'No type so no piping data available so get user specified
-                                GRD_HeatTransfer.TextMatrix(3, 2) = NewStringArray(0)
+                                GRD_HeatTransfer.TextMatrix(3, 2) = KSourceText(0)
                                 GRD_HeatTransfer.TextMatrix(3, 3) = ""
                             End If
                         Else
@@ -579,7 +579,7 @@ ExitFunction:
                                 GRD_HeatTransfer.TextMatrix(3, 3) = CMB_InsulationDataName.Text
                             Else
                                 'There is no existing piping data so get user specified
-                                GRD_HeatTransfer.TextMatrix(3, 2) = NewStringArray(0)
+                                GRD_HeatTransfer.TextMatrix(3, 2) = KSourceText(0)
                                 GRD_HeatTransfer.TextMatrix(3, 3) = ""
                             End If
                         Else
@@ -728,4 +728,183 @@ ExitFunction:
     End Sub
 
 #End Region
+
+    ' The pipe database's friction models (GetRoughText numbers) whose values carry units: the
+    ' absolute roughness in length units and the resistance in s2/ft5 units.
+    Private Enum FrictionTypeEnum
+        rghAbsolute = 0
+        rghManning = 10
+    End Enum
+
+    ''' <summary>
+    ''' Enables the cost library controls when cost is included (report only or all costs) and the
+    ''' size range sets when sizing with linking option 0 or 1.
+    ''' </summary>
+    Private Sub SetupCostDBAndSizeRangeSet()
+        Dim CostIncluded As Boolean
+        Dim SizeRangesUsed As Boolean
+
+        CostIncluded = GetOption(FRM_Cost, -1) >= 1
+        LBL_CostDBDesc.Enabled = CostIncluded
+        LST_CostsInfo.Enabled = CostIncluded
+        BTN_SetPipeCost.Enabled = CostIncluded
+
+        SizeRangesUsed = GetOption(FRM_Linking, -1) <= 1 And GetOption(FRM_Sizing, -1) = 1
+        LBL_SizeRange.Enabled = SizeRangesUsed
+        LST_SizeRanges.Enabled = SizeRangesUsed
+
+    End Sub
+
+    ''' <summary>
+    ''' Fills the friction controls from LocalPipeObj, and with LoadMSTData also its material,
+    ''' size, type and the diameter, wall, geometry boxes. LoadDefaultFriction other than 0 picks
+    ''' the pipe type's default friction data set when the pipe names none.
+    ''' </summary>
+    Private Sub LoadMSTandFrictionData(ByRef LocalPipeObj As CPipe, Optional ByRef LoadMSTData As Boolean = False, Optional ByRef LoadDefaultFriction As Integer = 0)
+
+        Dim no_friction As Boolean
+        Dim temp_string As String
+        Dim material_index As Integer
+        Dim size_index As Integer
+        Dim type_index As Integer
+        Dim error_found As Boolean
+
+        If EXE_Mode Then On Error Resume Next
+
+        With LocalPipeObj
+
+            'Blank current data, Will be filled if necessary below
+            TXT_Friction.Text = ""
+
+            If LoadMSTData Then
+                If EmptyString(.Material) Then
+                    error_found = Change_ComboBox_ListIndex(CMB_Material, "(User Specified)", False, False, False)
+                Else
+                    error_found = Change_ComboBox_ListIndex(CMB_Material, .Material, False, False, False)
+                    error_found = Change_ComboBox_ListIndex(CMB_Size, .Size, False, False, False)
+                    error_found = Change_ComboBox_ListIndex(CMB_Type, .MaterialType, False, True, False)
+                End If
+
+                ' A value shows only beside the units it was stored in.
+                TXT_InnerDiameter.Text = ""
+                If UnitsExist(.IDUnits) Then
+                    If Change_ComboBox_ListIndex(CMB_InnerDiameterUnits, .IDUnits, False, False, False) Then TXT_InnerDiameter.Text = ToSTR(.ID)
+                End If
+                TXT_WallThickness.Text = ""
+                If UnitsExist(.WallThicknessUnits) Then
+                    If Change_ComboBox_ListIndex(CMB_WallThicknessUnits, .WallThicknessUnits, False, False, False) Then TXT_WallThickness.Text = ToSTR(.WallThickness)
+                End If
+                TXT_ModulusElasticity.Text = ""
+                If UnitsExist(.ModulusElasticityUnits) Then
+                    If Change_ComboBox_ListIndex(CMB_ModulusElasticityUnits, .ModulusElasticityUnits, False, False, False) Then TXT_ModulusElasticity.Text = ToSTR(.ModulusElasticity)
+                End If
+                If .PoissonRatio > 0 Then
+                    TXT_PoissonRatio.Text = ToSTR(.PoissonRatio)
+                Else
+                    TXT_PoissonRatio.Text = ""
+                End If
+
+                CMB_Geometry.SelectedIndex = CMB_Geometry.AFTListGetIndex(.Geometry)
+                TXT_NonCylinder1.Text = ""
+                TXT_NonCylinder2.Text = ""
+                If .Geometry > 0 Then
+                    If UnitsExist(.NonCylinderDimension1Units) Then
+                        If Change_ComboBox_ListIndex(CMB_NonCylinder1Units, .NonCylinderDimension1Units, False, False, False) Then TXT_NonCylinder1.Text = ToSTR(.NonCylinderDimension1)
+                    End If
+                    If UnitsExist(.NonCylinderDimension2Units) Then
+                        If Change_ComboBox_ListIndex(CMB_NonCylinder2Units, .NonCylinderDimension2Units, False, False, False) Then TXT_NonCylinder2.Text = ToSTR(.NonCylinderDimension2)
+                    End If
+                End If
+            End If
+
+            material_index = CMB_Material.AFTListSelectedValue()
+            ' Size and type indexes are -1 when nothing is selected.
+            If CMB_Size.SelectedItem Is Nothing Then
+                size_index = -1
+            Else
+                size_index = CMB_Size.AFTListSelectedValue()
+            End If
+            If CMB_Type.SelectedItem Is Nothing Then
+                type_index = -1
+            Else
+                type_index = CMB_Type.AFTListSelectedValue()
+            End If
+
+            Call ClearOptions(FRM_FrictionDatabase)
+            OPT_FrictionDatabase_Database.Enabled = True
+
+            ' Unspecified is chosen only when no database is stored and the caller did not ask for
+            ' a default friction.
+            If EmptyString(.RoughnessDB) And LoadDefaultFriction = 0 Then
+
+                OPT_FrictionDatabase_Unspecified.Checked = True
+                no_friction = False
+
+            Else
+
+                OPT_FrictionDatabase_Database.Checked = True
+                error_found = Change_ComboBox_ListIndex(CMB_FrictionDatabase, .RoughnessDB, False, False, False)
+                ' A stored data set keeps the database option and restores only the roughness
+                ' units; the data set itself gives the value.
+                If error_found Then
+                    no_friction = True
+                    error_found = Change_ComboBox_ListIndex(CMB_FrictionUnits, .RoughnessUnits, False, False, False)
+                ElseIf material_index > 0 And size_index > 0 And type_index > 0 Then
+                    temp_string = COMPDATA.PipeMaterialList(material_index).PipeSize(size_index).PipeType(type_index).FrictionDataSetDefault
+                    error_found = Change_ComboBox_ListIndex(CMB_FrictionDatabase, temp_string, False, False, False)
+                    If Not error_found Then
+                        OPT_FrictionDatabase_Unspecified.Checked = True
+                        no_friction = False
+                    Else
+                        If UnitsExist(.RoughnessUnits) Then
+                            error_found = Change_ComboBox_ListIndex(CMB_FrictionUnits, .RoughnessUnits, False, False, False)
+                        End If
+                        no_friction = True
+                    End If
+                    If COMPDATA.PipeMaterialList(material_index).PipeSize(size_index).PipeType(type_index).NumFrictionDataSets(-1, -1) = 0 Then
+                        OPT_FrictionDatabase_Database.Enabled = False
+                    End If
+                Else
+                    no_friction = False
+                    OPT_FrictionDatabase_Unspecified.Checked = True
+                    OPT_FrictionDatabase_Database.Enabled = False
+                End If
+
+            End If
+
+            If no_friction = False Then
+                CMB_FrictionType.SelectedIndex = CMB_FrictionType.AFTListGetIndex(.RoughnessType)
+
+                TXT_Friction.Text = ""
+                ' Types 0 and 10 carry units: diameter units for 0, resistance units for 10. Type
+                ' 1 accepts zero, while 3 and 4 need a positive value. Any other type leaves the
+                ' text blank.
+                Select Case .RoughnessType
+                    Case 0
+                        If UnitsExist(.RoughnessUnits) Then
+                            TXT_Friction.Text = ToSTR(.Roughness)
+                            error_found = Change_ComboBox_ListIndex(CMB_FrictionUnits, .RoughnessUnits, False, False, False)
+                        End If
+                        If CMB_FrictionUnits.SelectedIndex < 0 Then
+                            Load_Diameter_Units(CMB_FrictionUnits)
+                            TXT_Friction.Text = ""
+                        End If
+                    Case 10
+                        If UnitsExist(.RoughnessUnits) Then
+                            TXT_Friction.Text = ToSTR(.Roughness)
+                            error_found = Change_ComboBox_ListIndex(CMB_FrictionUnits, .RoughnessUnits, False, False, False)
+                        End If
+                        If CMB_FrictionUnits.SelectedIndex < 0 Then
+                            Load_Resistance_Units(CMB_FrictionUnits)
+                            TXT_Friction.Text = ""
+                        End If
+                    Case 1
+                        If .Roughness >= 0 Then TXT_Friction.Text = ToSTR(.Roughness)
+                    Case 3, 4
+                        If .Roughness > 0 Then TXT_Friction.Text = ToSTR(.Roughness)
+                End Select
+            End If
+
+        End With
+    End Sub
 End Class

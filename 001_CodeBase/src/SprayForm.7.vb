@@ -38,7 +38,7 @@ Partial Friend Class SprayForm
 ExitSub:
 		Exit Sub
 ErrorHandler: 
-		Call MsgBox(ErrorToString, MsgBoxStyle.OKOnly + MsgBoxStyle.Exclamation, ResolveResString(100))
+		Call MsgBox(ErrorToString, MsgBoxStyle.OKOnly + MsgBoxStyle.Exclamation, AFTAppName)
         Resume ExitSub
 	End Sub
 	

@@ -374,4 +374,11 @@ Partial Friend Class TransferPipeLayout_Form
     End Sub
 
 
+    ' Application numbers of the other products that share this import. No application number
+    ' of this program is negative (GlobalMod.appNumbers), so here an EPANet emitter always takes
+    ' the sprinkler-K path.
+    Private Enum ApplicationNumber
+        TransferPipeLayout = -1
+        StaticMixerDesign = -2
+    End Enum
 End Class

@@ -407,9 +407,8 @@ SkipObject:
                             ' every slot, but the delta only on slots with a negative number.
                             For PipeIndex = 0 To JctObj(JctIndex).NumberOfPipes()
                                 If JctObj(JctIndex).PipeNumber(PipeIndex) < 0 Then
-                                    JctObj(JctIndex).JBranch.set_ElevationDelta(PipeIndex, _
-                                                                              JctObj(JctIndex).ElevationOut() - _
-                                                                              JctObj(JctIndex).Elevation())
+                                    JctObj(JctIndex).JBranch.ElevationDelta(PipeIndex) = JctObj(JctIndex).ElevationOut() - _
+                                                                              JctObj(JctIndex).Elevation()
                                 End If
                                 JctObj(JctIndex).JBranch.ElevationDeltaUnits() = JctObj(JctIndex).ElevationUnits()
                             Next PipeIndex

@@ -33,11 +33,11 @@ Partial Friend Class ValveForm
             .Enabled = True
             .BindStart()
             For i = 1 To ADDLOSSMGR(2).count
-                Select Case ADDLOSSMGR(2).Item(i).Source
+                Select Case ADDLOSSMGR(2).AddLossItem(i).Source
                     Case CAddLoss.addlossSourceEnum.addlossSourceUser
-                        .AFTListAdd(ADDLOSSMGR(2).Item(i).GetDisplayName(2, True), ADDLOSSMGR(2).LossItemIndex(i))
+                        .AFTListAdd(ADDLOSSMGR(2).AddLossItem(i).GetDisplayName(2, True), ADDLOSSMGR(2).LossItemIndex(i))
                     Case CAddLoss.addlossSourceEnum.addlossSourceCrane, CAddLoss.addlossSourceEnum.addlossSourceIdelchik, CAddLoss.addlossSourceEnum.addlossSourceMiller
-                        .AFTListAdd(ADDLOSSMGR(2).Item(i).GetDisplayName(2, True), ADDLOSSMGR(2).LossItemIndex(i))
+                        .AFTListAdd(ADDLOSSMGR(2).AddLossItem(i).GetDisplayName(2, True), ADDLOSSMGR(2).LossItemIndex(i))
                 End Select
             Next i
 

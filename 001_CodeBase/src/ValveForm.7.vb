@@ -457,7 +457,7 @@ Partial Friend Class ValveForm
             JctObj(0) = Nothing
             JctObj(0) = New CJctCommon
             With JctObj(0)
-                Call .InitializeJctType(JctTypeEnum.ValveJct)
+                Call .InitializeJctType(JunctionTypeEnum.VALVE)
             End With
         End If
 

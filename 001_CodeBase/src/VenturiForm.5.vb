@@ -305,7 +305,7 @@ ErrorHandler:
             'raw data sets to this name.
             If TempRawDataOverwrite = 3 Then
                 ' Mode 3 pushes this reference key to every other user of the raw data set.
-                RawDataManager.UpdateDataForAllReferences(FormJctObj, RawdataComponentEnum.rdataJunction, FormJctObj.RawDataFileName, TempRawDataObj.RefKey, 0)
+                RawDataManager.UpdateDataForAllReferences(FormJctObj, objtypesEnum.objtypeJct, FormJctObj.RawDataFileName, TempRawDataObj.RefKey, 0)
             End If
 
             'In all cases set the reference the original object
@@ -440,7 +440,7 @@ ErrorHandler:
                 ' from the original name to the new one.
                 .Scenario(.CurrentNumber).UpdateScenarioJct(CurrentJctIndex, ParentJctIndices, False)
             End With
-            Call RawDataManager.ChangeRawDataRefsOnDataSetChange(JctObj(CurrentJctIndex).Number, RawdataComponentEnum.rdataJunction, originalRawDataReference, JctObj(CurrentJctIndex).RawDataFileName)
+            Call RawDataManager.ChangeRawDataRefsOnDataSetChange(JctObj(CurrentJctIndex).Number, objtypesEnum.objtypeJct, originalRawDataReference, JctObj(CurrentJctIndex).RawDataFileName)
         End If
 
         UnloadJctData = True

@@ -28,6 +28,14 @@ Namespace MatLibArrow6
                 Case Else : Throw New ArgumentOutOfRangeException(NameOf(part))
             End Select
         End Function
+
+        ''' <summary>
+        ''' The library's information by part number. This stand-in holds no information beyond
+        ''' its version, so it gives the parts of VerInfo.
+        ''' </summary>
+        Public Function MatrixInfo(ByVal part As Integer) As Integer
+            Return VerInfo(part)
+        End Function
     End Class
 
 End Namespace

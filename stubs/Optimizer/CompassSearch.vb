@@ -14,7 +14,6 @@ Option Explicit On
 Friend Class CompassSearch
 
     Private NumVariables As Integer
-    Private Sign As Double
     Private LowerBound() As Double
     Private UpperBound() As Double
     Private BaseX() As Double
@@ -36,9 +35,8 @@ Friend Class CompassSearch
     Friend Shared Current As New CompassSearch
 
     ''' <summary>Starts a run from X (clamped to the bounds) and leaves X as the first point to evaluate.</summary>
-    Friend Sub Start(ByVal NDV As Integer, ByRef X As Double, ByRef XL As Double, ByRef XU As Double, ByVal Maximize As Boolean)
+    Friend Sub Start(ByVal NDV As Integer, ByRef X As Double, ByRef XL As Double, ByRef XU As Double)
         NumVariables = NDV
-        Sign = If(Maximize, -1.0, 1.0)
         LowerBound = ReadArray(XL, NDV)
         UpperBound = ReadArray(XU, NDV)
         BaseX = ReadArray(X, NDV)
@@ -72,7 +70,7 @@ Friend Class CompassSearch
     ''' </summary>
     Friend Function Advance(ByRef X As Double, ByRef Obj As Double, ByRef G As Double, ByVal NCON As Integer) As Boolean
         Dim Constraints() As Double = ReadArray(G, NCON)
-        Dim F As Double = Sign * Obj
+        Dim F As Double = Obj
         Dim V As Double = Violation(Constraints)
         Evaluations += 1
 
@@ -122,7 +120,7 @@ Friend Class CompassSearch
 
         ' Done: hand back the best point and its values.
         WriteArray(X, BaseX)
-        Obj = Sign * BaseF
+        Obj = BaseF
         WriteArray(G, BaseG)
         DotOutput.WriteLine("Compass search finished after " & Evaluations & " evaluations: objective " & Obj.ToString() & ", largest constraint violation " & BaseViolation.ToString())
         Return False
@@ -142,7 +140,7 @@ Friend Class CompassSearch
         BaseF = F
         BaseViolation = V
         BaseG = Constraints
-        DotOutput.WriteLine("Evaluation " & Evaluations & ": objective " & (Sign * F).ToString() & ", largest constraint violation " & V.ToString())
+        DotOutput.WriteLine("Evaluation " & Evaluations & ": objective " & F.ToString() & ", largest constraint violation " & V.ToString())
     End Sub
 
     Private Function Clamp(ByVal Index As Integer, ByVal Value As Double) As Double
@@ -154,12 +152,12 @@ Friend Class CompassSearch
     ''' <summary>
     ''' One step of a reverse-communication run, as DOT, ALLDOT, ALLDOTC and OPTIM take it: Info 0
     ''' starts a run, and on return Info 1 asks for the objective and constraints at X, Info 0 says
-    ''' the run is over. IPRM(19) (the 19th entry after IPRM's first) is 0 when an evaluation is
+    ''' the run is over. IPRM(19) (counted from the IPRM(1) handed over) is 0 when an evaluation is
     ''' asked for and -1 when not; IPRM(18), the error code, is 0. The objective is always
     ''' minimised: the program hands it over already signed for that (its objective update negates
-    ''' it for a maximisation), so MinMax is not applied a second time.
+    ''' it for a maximisation), so the routines' MinMax is not applied a second time.
     ''' </summary>
-    Friend Shared Sub RunStep(ByRef Info As Integer, ByVal NDV As Integer, ByVal NCON As Integer, ByRef X As Double, ByRef XL As Double, ByRef XU As Double, ByRef Obj As Double, ByVal MinMax As Integer, ByRef G As Double, ByRef IPRM As Integer)
+    Friend Shared Sub RunStep(ByRef Info As Integer, ByVal NDV As Integer, ByVal NCON As Integer, ByRef X As Double, ByRef XL As Double, ByRef XU As Double, ByRef Obj As Double, ByRef G As Double, ByRef IPRM As Integer)
         SetAt(IPRM, 17, 0)
         If NDV <= 0 Then
             Info = 0
@@ -167,7 +165,7 @@ Friend Class CompassSearch
             Return
         End If
         If Info = 0 Then
-            Current.Start(NDV, X, XL, XU, False)
+            Current.Start(NDV, X, XL, XU)
             Info = 1
             SetAt(IPRM, 18, 0)
         ElseIf Current.Advance(X, Obj, G, NCON) Then

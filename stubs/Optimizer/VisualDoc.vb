@@ -10,12 +10,12 @@ Public Module VisualDocDll
 
     ''' <summary>Continuous optimisation step (reverse communication; see CompassSearch.RunStep). The discrete tables are not used.</summary>
     Public Sub ALLDOT(ByRef Info As Integer, ByRef Method1 As Integer, ByRef IPRINT As Integer, ByRef NDV As Integer, ByRef NCON As Integer, ByRef X As Double, ByRef XL As Double, ByRef XU As Double, ByRef Obj As Double, ByRef MinMax As Integer, ByRef G As Double, ByRef RPRM As Double, ByRef IPRM As Integer, ByRef WK As Double, ByRef NRWK As Integer, ByRef IWK As Integer, ByRef NRIWK As Integer, ByRef DISCRT As Double, ByRef IDISCR As Integer)
-        CompassSearch.RunStep(Info, NDV, NCON, X, XL, XU, Obj, MinMax, G, IPRM)
+        CompassSearch.RunStep(Info, NDV, NCON, X, XL, XU, Obj, G, IPRM)
     End Sub
 
     ''' <summary>Continuous optimisation step (reverse communication; see CompassSearch.RunStep).</summary>
     Public Sub DOT(ByRef Info As Integer, ByRef Method1 As Integer, ByRef IPRINT As Integer, ByRef NDV As Integer, ByRef NCON As Integer, ByRef X As Double, ByRef XL As Double, ByRef XU As Double, ByRef Obj As Double, ByRef MinMax As Integer, ByRef G As Double, ByRef RPRM As Double, ByRef IPRM As Integer, ByRef WK As Double, ByRef NRWK As Integer, ByRef IWK As Integer, ByRef NRIWK As Integer)
-        CompassSearch.RunStep(Info, NDV, NCON, X, XL, XU, Obj, MinMax, G, IPRM)
+        CompassSearch.RunStep(Info, NDV, NCON, X, XL, XU, Obj, G, IPRM)
     End Sub
 
     ''' <summary>

@@ -1,0 +1,71 @@
+' The main window behind the licence check, as the tests drive it. The user's files and the models
+' go to a temp folder.
+Friend Module PipeNet
+
+    Friend ReadOnly TempFolder As String = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), "PipeNet.Tests")).FullName
+
+    ''' <summary>The folder of the user's files (INI, user data), empty at the first start.</summary>
+    Friend ReadOnly UserFolder As String = NewUserFolder()
+
+    Private Function NewUserFolder() As String
+        Dim Folder As String = IO.Path.Combine(TempFolder, "User")
+        If IO.Directory.Exists(Folder) Then IO.Directory.Delete(Folder, True)
+        Return IO.Directory.CreateDirectory(Folder).FullName
+    End Function
+
+    ''' <summary>
+    ''' StartForm_Load's steps behind the licence check, then the main window shown.
+    ''' </summary>
+    Friend Sub OpenMainWindow()
+        Dialogs.Watch()
+        StartTests.StartBehindLicenceCheck()
+        StartTests.ShowMainWindow()
+    End Sub
+
+    Friend Sub CloseMainWindow()
+        ModelSavedFlag = True
+        Dialogs.DisposeAnswered()
+        If FORMMDI IsNot Nothing AndAlso Not FORMMDI.IsDisposed Then FORMMDI.Close()
+        Dialogs.Reset()
+    End Sub
+
+    Friend Function TempFile(ByVal Name As String) As String
+        Dim FilePath As String = IO.Path.Combine(TempFolder, Name)
+        If IO.File.Exists(FilePath) Then IO.File.Delete(FilePath)
+        Return FilePath
+    End Function
+
+    ''' <summary>
+    ''' Two assigned-pressure junctions (14.8 and 14.7 psia, 68 deg. F) placed on the workspace and one
+    ''' pipe between them (1000 ft, 0.05 ft inside diameter), the way the API adds them; the data
+    ''' go into the members the property windows fill. The working fluid is air.
+    ''' </summary>
+    Friend Sub BuildTwoPressureModel()
+        Dim Api As New AFTAPI.AFTAPIService
+        Assert.Equal("", Api.AFTAPIAddJctByCoords(JunctionTypeEnum.PRESSURE_KNOWN, 1, 100, 100))
+        Assert.Equal("", Api.AFTAPIAddJctByCoords(JunctionTypeEnum.PRESSURE_KNOWN, 2, 400, 100))
+        Assert.Equal("", Api.AFTAPIAddPipe(1, 1, 2))
+        For Each Jct As Object() In {New Object() {1, 14.8!}, New Object() {2, 14.7!}}
+            With JctObj(JctIndexFromTag(CInt(Jct(0))))
+                .JPresKnown.Pressure = CSng(Jct(1))
+                .JPresKnown.PressureUnits = "psia"
+                .JPresKnown.Temperature = 68
+                .JPresKnown.TemperatureUnits = "deg. F"
+                .IsJctDefined(False, False)
+            End With
+        Next
+        With PipeObj(1)
+            .LengthUnits = "feet"
+            .AddLengthSegment(1000)
+            .IDUnits = "feet"
+            .ID = 0.05
+            .IsPipeDefined(True)
+        End With
+        ReDim SystemData.ProjectFluid(1)
+        SystemData.ProjectFluid(1) = New CFluid
+        SystemData.ProjectFluid(1).FluidName = "air"
+        SystemData.NumberOfProjectFluids = 1
+        ModelSavedFlag = False
+    End Sub
+
+End Module

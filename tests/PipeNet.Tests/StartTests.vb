@@ -1,0 +1,142 @@
+' The program's start behind its licence check: the steps StartForm_Load runs, then the main window.
+Public Class StartTests
+
+    ''' <summary>
+    ''' Runs one of StartForm's own private start steps (SetInitialFileNames, CheckNetworkInstallation,
+    ''' InitialInfo) on a splash form that is never shown.
+    ''' </summary>
+    Private Shared Sub StartStep(ByVal Splash As StartForm, ByVal Name As String)
+        GetType(StartForm).GetMethod(Name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Splash, Nothing)
+    End Sub
+
+    ''' <summary>
+    ''' StartForm_Load's steps, without CheckAppProtection and CheckOutRequestedModules (the licence
+    ''' stand-ins refuse them), up to the main window with its primary windows, ready to be shown.
+    ''' The user's files (INI, user data, user database list, toolbar) go to the test folder, as a
+    ''' [SEARCH PATHS] entry in Control.aft would place them.
+    ''' </summary>
+    Friend Shared Sub StartBehindLicenceCheck()
+        Using Splash As New StartForm
+            GeneralDebugFlag = gendebugEnum.gendebugNone
+            EXE_Mode = True
+            SetVersionInfo()
+            SetRegionalSettings()
+            SetupGlobalPaths()
+            For Each i As Integer In {1, 3, 5, 6}
+                PathObj(i).SetUpPathObj(PathObj(i).FileKeyWord, PathObj(i).FileName, UserFolder)
+            Next
+            StartStep(Splash, "SetInitialFileNames")
+            Read_INI_INIControls()
+            StartStep(Splash, "CheckNetworkInstallation")
+
+            LimitRuns = 0
+            MeansCostDataAvailable = False
+            KBaseEnabled = False
+            FormGlobalMesssage = New CancelForm
+            GSCEnabled = False
+            XTSEnabled = False
+            APSEnabled = False
+            ANSEnabled = False
+            SSLEnabled = False
+            LoadModuleStartDefaults()
+            ModelSavedFlag = True
+
+            ProtectionMode = protectmodeEnum.protectmodeNoProtection
+            AutoSaveObj = New CAutoSave
+            Read_INI_GeneralPref(1)
+            Read_INI_ActivateModules()
+
+            Initialize()
+            SetUpUnitArray()
+            SetUpOutputParamObjects()
+            StringObj = New clsString
+            AllJctTypeObj = New CJctCommon
+            AllJctTypeObj.SetObjWithAllJctTypes()
+            AllJctTypeObj.ThisIsATempObj = True
+            GeneralPipeDataObj = New CPipe
+            GeneralPipeDataObj.ThisIsATempObj = True
+            ReDim PipeObj(0)
+            PipeObj(0) = New CPipe
+            LanguageObj = New CLanguage()
+            LanguageObj.OutputLanguage = 0
+
+            FORMMDI = New MDI_Form
+            FORMMenus = FORMMDI
+            FORMMDI.Initiialize()
+            FORMMDI.SetAppEnabled(False)
+            StartStep(Splash, "InitialInfo")
+            InitializeCallTree()
+            FORMMenus.tb_File_SmartPlant.Visible = False
+            FORMMenus.tb_Analysis_OptimizationControl.Visible = False
+            FORMMenus.tb_Analysis_CostSettings.Visible = True
+            FORMMDI.ShowMainForms()
+
+            PipeConstraints = New CConstraintManager
+            PipeConstraints.InitializeConstraintTypes(-1)
+            PumpConstraints = New CConstraintManager
+            PumpConstraints.InitializeConstraintTypes(17)
+            CVConstraints = New CConstraintManager
+            CVConstraints.InitializeConstraintTypes(9)
+            JctConstraints = New CConstraintManager
+            JctConstraints.InitializeConstraintTypes(0)
+            TransOutFile = New CTransientOutput
+            With AllJctTypeObj
+                SetDemoColors()
+                .InitialPressure = .CheckAndSetIconColors(3)
+                .InitialTemperature = .CheckAndSetIconColors(2)
+                .InitialCost = .CheckAndSetIconColors(1)
+            End With
+
+            ReadApplicationInitializationFile()
+            InitializeProjectObjects()
+            SetupNewProject()
+            XTSTotkenState = copyproStateEnum.copyproStateUnknown
+            GSCTotkenState = copyproStateEnum.copyproStateUnknown
+            SSLTotkenState = copyproStateEnum.copyproStateUnknown
+            PFATotkenState = copyproStateEnum.copyproStateUnknown
+            APSTotkenState = copyproStateEnum.copyproStateUnknown
+            ANSTotkenState = copyproStateEnum.copyproStateUnknown
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' The rest of StartForm_Load when the start-up window is not asked for: the main window shown
+    ''' with the workspace active, the saved layout, and the window enabled.
+    ''' </summary>
+    Friend Shared Sub ShowMainWindow()
+        FORMMDI.Show()
+        FORMMDI.ScenarioMgrControl1.initialize()
+        FORMMDI.Visible = True
+        FORMMDI.SetActiveForm(FORMWorkspace)
+        Read_INI_Layout()
+        If LayoutRead = False Then FORMWorkspace.Show()
+        SetupDemo()
+        FORMMDI.SetAppEnabled(True)
+        Application.DoEvents()
+    End Sub
+
+    <Fact>
+    Public Sub StartShowsMainWindowWithWorkspaceActive()
+        StartBehindLicenceCheck()
+        FORMMDI.Show()
+        FORMMDI.ScenarioMgrControl1.initialize()
+        FORMMDI.Visible = True
+        FORMMDI.SetActiveForm(FORMWorkspace)
+        Application.DoEvents()
+        Try
+            Assert.True(FORMMDI.Visible)
+            Assert.Equal(AFTAppName & " - Untitled", FORMMDI.Text)
+            Assert.Equal(PrimaryWindowEnum.WORKSPACE_WINDOW, FORMMDI.PrimaryWindowActive)
+            For Each Primary As Form In New Form() {FORMWorkspace, FORMInput, FORMOutput, FormGraphTabber, FORMVisual}
+                Assert.NotNull(Primary)
+                Assert.Same(FORMMDI, Primary.TopLevelControl)
+            Next
+            Assert.Same(FORMMDI, FORMMDIControls.TopLevelControl)
+            Assert.Equal(0, MaxPipeIndex)
+            Assert.Equal(0, MaxJctIndex)
+        Finally
+            CloseMainWindow()
+        End Try
+    End Sub
+
+End Class
