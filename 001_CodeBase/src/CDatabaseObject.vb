@@ -129,6 +129,20 @@ Friend Class CDatabaseObject
 	End Enum
 	
 	''' <summary>
+	''' Whether a database ships with the program or was made by the user.
+	''' </summary>
+	Public Enum dbtypeEnum
+		dbtypeBuiltIn = 1
+	End Enum
+	
+	''' <summary>
+	''' The folder a database is stored in. New databases are always stored in the local folder.
+	''' </summary>
+	Public Enum DatabaseIDEnum
+		dbidLocalMachineFolder = 1
+	End Enum
+	
+	''' <summary>
 	''' Width of the field data at the start of an old-format line, the form without commas. The
 	''' rest of that line is the description.
 	''' </summary>

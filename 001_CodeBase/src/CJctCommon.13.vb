@@ -628,4 +628,24 @@ CatchAll:
 
 #End Region
 
+    ''' <summary>
+    ''' The library index of the valve fitting whose name is ValveName, or 0 when no valve fitting has
+    ''' that name. MatchCase False compares the names without regard to case.
+    ''' </summary>
+    Private Function VlvDBType(ByVal ValveName As String, ByVal MatchCase As Boolean) As Integer
+        Dim Index As Integer
+        Dim LossItem As CAddLoss
+
+        Index = 1
+        LossItem = COMPDATA.AddLossMgr.AddLossItem(Index)
+        Do While LossItem IsNot Nothing
+            If LossItem.Category = CAddLoss.addlossCatEnum.addlossCatValve Then
+                If String.Compare(Trim(LossItem.Name), Trim(ValveName), Not MatchCase) = 0 Then Return Index
+            End If
+            Index = Index + 1
+            LossItem = COMPDATA.AddLossMgr.AddLossItem(Index)
+        Loop
+        Return 0
+    End Function
+
 End Class

@@ -569,7 +569,7 @@ Partial Friend Class CJctHeatExch
 					RawFName = Parent.RawDataFileName
 					RawNum = COMPDATA.RawDataManager.GetDataSetIndex(RawFName)
 					If RawNum > 0 Then
-						RawData = COMPDATA.RawDataManager.Item(RawNum)
+						RawData = COMPDATA.RawDataManager.RawDataSet(RawNum)
 						If RawData.NumDataPoints > 1 Then
 							CouldntTab = True
 						End If

@@ -31,7 +31,7 @@ Partial Friend Class CJctPump
                             DataSetIndex = COMPDATA.RawDataManager.GetDataSetIndex(.RawDataFileName)
                             If DataSetIndex > 0 Then
                                 ' A curve needs at least two data points, so a single point fails.
-                                If COMPDATA.RawDataManager.Item(DataSetIndex).NumDataPoints > 1 Then
+                                If COMPDATA.RawDataManager.RawDataSet(DataSetIndex).NumDataPoints > 1 Then
                                     TestCondition = True
                                 End If
                             ElseIf AllowExtendedResults Then
@@ -243,6 +243,45 @@ Partial Friend Class CJctPump
 
         Return JctPropertiesOK
 
+    End Function
+
+    ''' <summary>
+    ''' Checks the transient data against its repeat settings: a repeated transient must end on
+    ''' the value it starts with. Returns True with ErrorMessage untouched when there are no data
+    ''' points, the analysis is steady or a special condition is set.
+    ''' </summary>
+    Public Function SteadyTransientConsistent(ByRef ParentObj As CJctCommon, ByRef ErrorMessage As String) As Boolean
+        Dim vOrg, vLastPt As Single
+        Dim InconsistentData As Boolean
+
+        SteadyTransientConsistent = True
+        If TransientData(0).NumDataPoints = 0 Then Exit Function
+        If FORMMDI.AnalysisType = analysisTypeEnum.analysisTypeSteady Then Exit Function
+        If TransientSpecialCondition <> 0 Then Exit Function
+
+        ErrorMessage = ""
+        If RepeatTransient(0) Then
+            vOrg = TransientData(0).YValue(1, 1)
+            vLastPt = TransientData(0).YValue(TransientData(0).NumDataPoints, 1)
+            If NearRealNumbers(vOrg, vLastPt, 0.99999) = False Then
+                InconsistentData = True
+                ErrorMessage = "The first transient is specified to repeat, but the first and last data points are different."
+            End If
+        ElseIf RepeatTransient(1) And AbsoluteTime >= 2 Then
+            vOrg = TransientData(1).YValue(1, 1)
+            vLastPt = TransientData(1).YValue(TransientData(1).NumDataPoints, 1)
+            If NearRealNumbers(vOrg, vLastPt, 0.99999) = False Then
+                InconsistentData = True
+                ErrorMessage = "The second transient is specified to repeat, but the first and last data points are different."
+            End If
+        End If
+        If InconsistentData Then
+            ErrorMessage = ErrorMessage & vbCrLf
+            ErrorMessage = ErrorMessage & vbCrLf & "The first data point is " & FormatStandard(vOrg, True) & "."
+            ErrorMessage = ErrorMessage & vbCrLf & "The last data point is " & FormatStandard(vLastPt, True) & "."
+        End If
+
+        SteadyTransientConsistent = Not InconsistentData
     End Function
 
 End Class

@@ -95,6 +95,22 @@ Partial Friend Class CJctPump
 	End Sub
 	
 	''' <summary>
+	''' Adds a point (motor load, efficiency) after the last one of the motor efficiency data.
+	''' </summary>
+	Public Sub AddMotorEff(ByVal Load As Single, ByVal Efficiency As Single)
+		If mvarMotorEfficiency Is Nothing Then mvarMotorEfficiency = New CRawDataSet
+		mvarMotorEfficiency.AddXYData(Load, Efficiency)
+	End Sub
+
+	''' <summary>
+	''' Adds a point (speed, efficiency) after the last one of the VFD efficiency data.
+	''' </summary>
+	Public Sub AddVFDEff(ByVal Speed As Single, ByVal Efficiency As Single)
+		If mvarVFDEfficiency Is Nothing Then mvarVFDEfficiency = New CRawDataSet
+		mvarVFDEfficiency.AddXYData(Speed, Efficiency)
+	End Sub
+
+	''' <summary>
 	''' Resets the pump to defaults. JctName and MaxNumPipes are passed back from fields this method
 	''' does not change, and SpcCond always comes back as 0.
 	''' </summary>

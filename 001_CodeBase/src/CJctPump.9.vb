@@ -713,6 +713,34 @@ Partial Friend Class CJctPump
 
     End Sub
 
+    ''' <summary>
+    ''' Orders the configurations by impeller diameter, smallest first. The current configuration
+    ''' stays the same configuration at its new index.
+    ''' </summary>
+    Public Sub SortConfigsByImpeller()
+        Dim i As Integer
+        Dim j As Integer
+        Dim Moving As CPumpConfiguration
+        Dim Current As CPumpConfiguration = Nothing
+
+        If CurrentConfig > 0 And CurrentConfig <= mvarNumConfigs Then Current = mvarPumpConfig(CurrentConfig)
+        For i = 2 To mvarNumConfigs
+            Moving = mvarPumpConfig(i)
+            j = i - 1
+            Do While j >= 1
+                If mvarPumpConfig(j).ImpellerDia <= Moving.ImpellerDia Then Exit Do
+                mvarPumpConfig(j + 1) = mvarPumpConfig(j)
+                j = j - 1
+            Loop
+            mvarPumpConfig(j + 1) = Moving
+        Next i
+        If Current IsNot Nothing Then
+            For i = 1 To mvarNumConfigs
+                If mvarPumpConfig(i) Is Current Then CurrentConfig = i
+            Next i
+        End If
+    End Sub
+
     Public Sub AddConstraint(ByRef Name As String)
         If EXE_Mode Then On Error Resume Next
         ' An empty name is ignored. A name of only spaces passes this check and is stored as an

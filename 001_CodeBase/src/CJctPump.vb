@@ -27,6 +27,8 @@ Partial Friend Class CJctPump
 	Public SubmergedPumpTemperatureUnits As String
 	' Configuration data
 	Public CurrentConfig As Integer
+	' Set with PumpType when a pump is brought in from an EPANET model.
+	Public PumpCategory As Integer
 	Private mvarNumConfigs As Integer
 	Private mvarPumpConfig() As CPumpConfiguration
 	' Transient Data begins here

@@ -132,7 +132,7 @@ Partial Friend Class CJctReliefValve
                     If DataSetIndex > 0 Then
                         ' A raw data set counts only when it is found (index above zero) and has
                         ' at least two points.
-                        If COMPDATA.RawDataManager.Item(DataSetIndex).NumDataPoints > 1 Then
+                        If COMPDATA.RawDataManager.RawDataSet(DataSetIndex).NumDataPoints > 1 Then
                             CurveDataFound = True
                         End If
                     End If

@@ -730,7 +730,7 @@ Friend Class CJctScreen
         ElseIf CurveFitType = 2 Then
             i = COMPDATA.RawDataManager.GetDataSetIndex(Parent.RawDataFileName)
             Defined = False
-            If i > 0 Then Defined = (COMPDATA.RawDataManager.Item(i).NumDataPoints > 1)
+            If i > 0 Then Defined = (COMPDATA.RawDataManager.RawDataSet(i).NumDataPoints > 1)
         Else
             Defined = False
             For i = 0 To NumCurveFitConsts - 1

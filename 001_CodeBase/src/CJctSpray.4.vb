@@ -633,7 +633,7 @@ Partial Friend Class CJctSpray
                 If CurveFitType = CurveFitEnum.UseKCurve Then
                     Index = COMPDATA.RawDataManager.GetDataSetIndex(Parent.RawDataFileName)
                     If Index > 0 Then
-                        If COMPDATA.RawDataManager.Item(Index).NumDataPoints > 1 Then
+                        If COMPDATA.RawDataManager.RawDataSet(Index).NumDataPoints > 1 Then
                             LossValueOK = True
                         End If
                     End If

@@ -418,7 +418,7 @@ Friend Class CJctTeeWye
 		Dim DataIndex As Integer
 		With mvarMDStore
 			For DataIndex = 1 To .NumElements
-				SetJctTypeMDParam(.Item(DataIndex), True)
+				SetJctTypeMDParam(.Element(DataIndex), True)
 			Next DataIndex
 		End With
 		

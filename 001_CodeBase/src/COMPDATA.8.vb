@@ -938,6 +938,24 @@ Partial Module COMPDATA
     End Structure
 
     ''' <summary>
+    ''' A pipe's friction method (RoughnessType), numbered as PIPEMOD.GetRoughText names them:
+    ''' Colebrook-White works from the absolute roughness (0), Hazen-Williams (also written
+    ''' Williams-Hazen) is 3 and an explicit friction factor 4. Manning (10, as the pipe form's
+    ''' friction types number it), Kozeny-Carman, modified Williams-Hazen and user defined follow
+    ''' after the program's own methods; GetRoughText has no text for 11 to 13.
+    ''' </summary>
+    Public Enum RoughnessTypeEnum
+        ColebrookWhite = 0
+        HazenWilliams = 3
+        WilliamsHazen = 3
+        FrictionFactor = 4
+        Manning = 10
+        KozenyCarmen = 11
+        WilliamsHazenModified = 12
+        UserDefined = 13
+    End Enum
+
+    ''' <summary>
     ''' Group numbers run from 0 to 22 without gaps.
     ''' </summary>
     Friend Enum OutputParamGroupEnum

@@ -24,6 +24,11 @@ Friend Class CRawDataSet
     ''' </summary>
     Private mvarYValue(,) As Single
     Public TempObjIndex As Integer 'Index of the object stored in the temp dataobject
+    ''' <summary>
+    ''' Column titles and curve fit type (curvefittypeEnums) for showing the set as a table.
+    ''' </summary>
+    Public HeaderColumnNames As New List(Of String)
+    Public CurveType As Integer
     Private mvarNumRefObjects As Integer
     ''' <summary>
     ''' Parallel to mvarRefObjTagScenarioNum; both hold NumRefObjects entries from index 1.

@@ -640,7 +640,7 @@ Partial Friend Class CScenario
                 For i = 1 To .NumElements
                     ' The list holds IDs, not manager indices. IDs with no matching variable stay
                     ' in the list but set no flag.
-                    ID = .Value(i)
+                    ID = .Element(i)
                     j = GSCManager.GetVariableIndexFromID(ID)
                     If j > 0 Then
                         GSCManager.VariableObj(j).Apply = True
@@ -662,7 +662,7 @@ Partial Friend Class CScenario
                 For i = 1 To .NumElements
                     ' As with variables, IDs are translated to indices, and unmatched IDs set no
                     ' flag.
-                    ID = .Value(i)
+                    ID = .Element(i)
                     j = GSCManager.GetGoalIndexFromID(ID)
                     If j > 0 Then
                         GSCManager.GoalObj(j).Apply = True

@@ -1035,7 +1035,8 @@ Partial Friend Class CScenario
             If PipeObj(i) Is Nothing Then Continue For
             With PipeObj(i).AddLossObj
                 For k As Integer = 1 To .NumAddLosses
-                    If .LossID(k) > 0 AndAlso AddLossMgr.GetAddLossIndex(.LossID(k)) = 0 Then
+                    ' Special losses (area changes, added K: category 0) are not library items.
+                    If .LossID(k) > 0 AndAlso .LossCategory(k) <> 0 AndAlso AddLossMgr.GetAddLossIndex(.LossID(k)) = 0 Then
                         Entry = "Pipe " & ToSTR(PipeObj(i).Number) & " (" & Trim(PipeObj(i).Name) & "): fitting/loss ID " & ToSTR(.LossID(k))
                         If Not Missing.Contains(Entry) Then Missing.Add(Entry)
                     End If

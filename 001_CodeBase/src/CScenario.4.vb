@@ -167,7 +167,7 @@ Partial Class CScenario
 
         With ScenarioGSCVariables
             For j = 1 To .NumElements
-                ScenarioID = CInt(.Value(j))
+                ScenarioID = CInt(.Element(j))
                 ' The scenario stores IDs, not positions, so each is looked up again. IDs no
                 ' longer present (index 0 or less) are ignored.
                 NewElementPos = GSCManager.GetVariableIndexFromID(ScenarioID)
@@ -185,7 +185,7 @@ Partial Class CScenario
 
         With ScenarioGSCGoals
             For j = 1 To .NumElements
-                ScenarioID = CInt(.Value(j))
+                ScenarioID = CInt(.Element(j))
                 NewElementPos = GSCManager.GetGoalIndexFromID(ScenarioID)
                 If (NewElementPos > 0) Then
                     GSCManager.GoalObj(NewElementPos).Apply = True

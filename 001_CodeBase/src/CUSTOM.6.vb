@@ -109,9 +109,9 @@ Partial Module CUSTOM
                             If MatIndex > 0 Then ' Flag as being found in particular DB
                                 AddLossObj = AddLossMgr.AddLossItem(MatIndex)
                                 AddLossObj.DBSourceNum = j
-                                ' Entries from file and temp sources are locked against editing.
-                                ' Only other source types stay editable.
-                                If DatabaseObj(j).DBSourceType = CDatabaseObject.dbsourcetypeEnum.dbsourcetypeFile Or DatabaseObj(j).DBSourceType = CDatabaseObject.dbsourcetypeEnum.dbsourcetypeTemp Then
+                                ' Entries from the program's own database file are locked against
+                                ' editing. Only other source types stay editable.
+                                If DatabaseObj(j).DBSourceType = CDatabaseObject.dbsourcetypeEnum.dbsourcetypeFile Then
                                     AddLossObj.ReadOnly_AddLoss = True
                                 Else
                                     AddLossObj.ReadOnly_AddLoss = False

@@ -190,12 +190,6 @@ Partial Module ComponentData
         pfacutofftypePDPump = 1
     End Enum
 
-    Friend Enum kcorrectTypeEnum 'for pipe
-        kcorrectPipeFriction = 0 'non-optimized result
-        kcorrectATKF = 1 'optimized result
-        kcorrectNone_DEAD = 2 'no coorection applied. not available in current version !!!
-    End Enum
-
     Friend Enum TransTeeOptEnum
         transteeNone = 0
         transteeFlowAvg = 1

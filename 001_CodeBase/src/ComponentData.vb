@@ -9,7 +9,6 @@ Partial Module ComponentData
 
     Friend MDPref As ModelDataPref = New ModelDataPref()
 
-    Friend WorkspaceLabelsPref As WorkspaceLabelDefaults = New WorkspaceLabelDefaults 'workspace label defaults
     Friend SystemData As SystemProperties
     Friend SolutionData As SolutionInfo
     Friend OutputData As OutputStyle
@@ -150,124 +149,6 @@ Partial Module ComponentData
     '*****************************************************************************************************************************
     Friend ToolboxData(29) As ComponentData.ToolboxInfo
 
-    Friend VRParamsConvertedForLayers As New List(Of Workspace_Layers_Module.ParameterCombination)
-    ''' <summary>
-    ''' Set True only at the end of CreateLayerFromConvertedParams, once the imported layer is
-    ''' complete.
-    ''' </summary>
-    Public ConvertedVRParamLayerCreated As Boolean = False
-    Public Sub CreateLayerFromConvertedParams(ByVal ListToConvert As List(Of Workspace_Layers_Module.ParameterCombination), Optional ByVal FromAssistantImport As Boolean = False, Optional ByVal scenariopath As String = "", Optional ByVal MakeLayerVisible As Boolean = False)
-        Dim LayerName As String = "[Imported Visual Report Parameters]"
-        ' The scenario path goes into the layer name only for assistant imports with a non-empty
-        ' path. For example, path "Model1" gives "[Imported 'Model1' Visual Report Parameters]".
-        If FromAssistantImport And Not scenariopath = "" Then
-            LayerName = "[Imported '" + scenariopath + "' Visual Report Parameters]"
-        End If
-        ' The layer is created with the standard category, shown only when MakeLayerVisible is
-        ' True, and set not editable below.
-        Dim importedVRlayer As Workspace_Layers_DS.LayerRow = Workspace_Layers_Module.LayerInsert(LayerName, Workspace_Layers_Module.LayerCategoryEnum.Standard, False, False, False, False, False)
-        importedVRlayer.LayerSort = 0
-        importedVRlayer.LayerVisible = MakeLayerVisible
-        importedVRlayer.LayerEditable = False
-        ' The layer keeps its own applied-object lists rather than following the layer objects.
-        ' The tag lists are cleared so that only objects found in the scenarios below are shown.
-        DisplayTextSpecByLayer(importedVRlayer.LayerID).AppliedObjectsSameAsLayerObjects = False
-        DisplayTextSpecByLayer(importedVRlayer.LayerID).AppliedJctTags.Clear()
-        DisplayTextSpecByLayer(importedVRlayer.LayerID).AppliedPipeTags.Clear()
-        Dim ListOfPipesAddedToView As New List(Of Integer)
-        Dim ListOfJuncsAddedToView As New List(Of Integer)
-        ' One temporary pipe object and one temporary junction object are reused for every row, so
-        ' each ParseData overwrites the previous row's values. Only Number is read after each
-        ' parse.
-        Dim PipeOnVRLayer As New CPipe
-        Dim JctOnVRLayer As New CJctCommon
-        ' These shared selections are emptied and rebuilt from ListToConvert, so whatever was
-        ' selected before is lost.
-        CurrentPipeSelectedParameters.Clear()
-        CurrentJctSelectedParameters.Clear()
-        Dim RecomposedPipeData As String
-        'Add each parameter to the pipe or junction selection (but don't add the same parameter twice)
-        For Each Combo In ListToConvert
-            Dim newcombo As Workspace_Layers_Module.ParameterCombination
-            ' Pipe-side groups are picked by matching text in the enum member's name. Renaming a
-            ' group member therefore changes which selection it lands in. Any group whose name
-            ' holds PIPE, FORCES or SLURRY goes here, including the sizing, heat-transfer and pipe
-            ' special groups.
-            If Combo.Group.ToString.ToUpper.Contains("PIPE") Or Combo.Group.ToString.ToUpper.Contains("FORCES") Or Combo.Group.ToString.ToUpper.Contains("SLURRY") Then
-                ' Name parameters from every pipe group collapse to item 1 of the pipe special
-                ' group, so a name asked for in several groups is shown once.
-                If Workspace_Layers_Module.IsNameParam(Combo.Group, Combo.Id) Then
-                    newcombo = New Workspace_Layers_Module.ParameterCombination(OutputParamGroupEnum.paramGroupPipeSpecial, 1, Combo.Units)
-                Else
-                    newcombo = Combo
-                End If
-                If Not CurrentPipeSelectedParameters.Contains(newcombo) Then
-                    CurrentPipeSelectedParameters.Add(newcombo)
-                End If
-            Else
-                Select Case Combo.Group
-                    ' Only these junction-type groups are kept. Any other group that fails the
-                    ' pipe test above, including paramGroupJctSpecial itself, is dropped without
-                    ' notice.
-                    Case OutputParamGroupEnum.paramGroupJct, OutputParamGroupEnum.paramGroupJctTransient, OutputParamGroupEnum.paramGroupPmpSmry, OutputParamGroupEnum.paramGroupPmpTransient, OutputParamGroupEnum.paramGroupValveSmry, OutputParamGroupEnum.paramGroupValveTransient, OutputParamGroupEnum.paramGroupHexSmry, OutputParamGroupEnum.paramGroupHexTransient, OutputParamGroupEnum.paramGroupTankSmry, OutputParamGroupEnum.paramGroupTankTransient
-                        ' Name parameters from every junction group collapse to item 1 of the
-                        ' junction special group, so the name appears once however many groups ask
-                        ' for it.
-                        If Workspace_Layers_Module.IsNameParam(Combo.Group, Combo.Id) Then
-                            newcombo = New Workspace_Layers_Module.ParameterCombination(OutputParamGroupEnum.paramGroupJctSpecial, 1, Combo.Units)
-                        Else
-                            newcombo = Combo
-                        End If
-                        If Not CurrentJctSelectedParameters.Contains(newcombo) Then
-                            CurrentJctSelectedParameters.Add(newcombo)
-                        End If
-                End Select
-            End If
-        Next
-
-        ' Scenarios are numbered from 1, while pipe and junction rows are numbered from 0. A
-        ' scenario with no pipes gives an upper bound of -1, and the loop is skipped.
-        For CurrentWkspt = 1 To ScenarioMgr.NumScenarios
-            Dim NumPipes As Integer = ScenarioMgr.Scenario(CurrentWkspt).NumScenarioPipes - 1
-            For pipenum = 0 To NumPipes
-                RecomposedPipeData = ScenarioMgr.Scenario(CurrentWkspt).ScenarioPipeListData(pipenum, False)
-                ' Rows marked DELETED, or with a leading comma, a trailing comma or a run of empty
-                ' fields, are passed over without parsing. Such objects never get a tag on the
-                ' layer.
-                If RecomposedPipeData.Contains(",,,") Or RecomposedPipeData.StartsWith(",") Or RecomposedPipeData.EndsWith(",") Or RecomposedPipeData.StartsWith("DELETED") Then
-                    Continue For 'move to the next pipe
-                End If
-                PipeOnVRLayer.ThisIsATempObj = True
-                PipeOnVRLayer.ParseData(RecomposedPipeData, GlobalDeclarations.appNumbers.appNumberCurrent, 0)
-                ' The same object number can occur in several stored scenarios. This list makes
-                ' each number get exactly one tag across all of them.
-                If Not ListOfPipesAddedToView.Contains(PipeOnVRLayer.Number) Then
-                    ListOfPipesAddedToView.Add(PipeOnVRLayer.Number)
-                    DisplayTextSpecByLayer(importedVRlayer.LayerID).AppliedPipeTags.Add(PipeOnVRLayer.Number, New ObjectDisplayText(True, PipeOnVRLayer.Number))
-                End If
-            Next
-            Dim NumJcts As Integer = ScenarioMgr.Scenario(CurrentWkspt).NumScenarioJcts - 1
-            For jctnum = 0 To NumJcts
-                ' RecomposedPipeData holds junction rows in this loop.
-                RecomposedPipeData = ScenarioMgr.Scenario(CurrentWkspt).ScenarioJctListData(jctnum, False)
-                If RecomposedPipeData.Contains(",,,") Or RecomposedPipeData.StartsWith(",") Or RecomposedPipeData.EndsWith(",") Or RecomposedPipeData.StartsWith("DELETED") Then
-                    Continue For 'move to the next junction
-                End If
-                JctOnVRLayer.ThisIsATempObj = True
-                JctOnVRLayer.ParseData(RecomposedPipeData, True, GlobalDeclarations.appNumbers.appNumberCurrent, 0, -1)
-                If Not ListOfJuncsAddedToView.Contains(JctOnVRLayer.Number) Then
-                    ListOfJuncsAddedToView.Add(JctOnVRLayer.Number)
-                    DisplayTextSpecByLayer(importedVRlayer.LayerID).AppliedJctTags.Add(JctOnVRLayer.Number, New ObjectDisplayText(True, JctOnVRLayer.Number))
-                End If
-            Next
-        Next
-        ' Runs once, after every tag is added, so the layer text reflects the complete pipe and
-        ' junction sets.
-        Workspace_Layers_Module.LayerUpdateSelectedTextParameters(LayerDisplayTextSyncType.CurrentAppliedObjects, importedVRlayer.LayerID, False, False)
-        ' Set only after the layer is fully built. An exception earlier in the routine leaves it
-        ' False.
-        ConvertedVRParamLayerCreated = True
-    End Sub
     Public Function CheckModulesForUserDefaultParamGroup(ParamGroup As OutputParamGroupEnum, CurrentAppNum As GlobalDeclarations.appNumbers) As Boolean
         'Checks whether parameter groups are appropriate based on current data modules
         'Used for loading, converting, and merging data from other files

@@ -356,10 +356,10 @@ Partial Class CurveFitConfigurationForm
                             Case curvefittypeEnums.curvefittypePolynomial
                                 .NumCurveFitConsts(i) = ColCurveFitConstants(Col).NumConstants
                                 For j = 0 To 4
-                                    .PropertyConstant(i, j) = 0
+                                    .CurveFitConstant(i, j) = 0
                                 Next j
                                 For j = 0 To ColCurveFitConstants(Col).NumConstants - 1
-                                    .PropertyConstant(i, j) = ColCurveFitConstants(Col).ConstVal(j)
+                                    .CurveFitConstant(i, j) = ColCurveFitConstants(Col).ConstVal(j)
                                 Next j
                             ' Fit type 2 stores no constants.
                             Case 2
@@ -375,9 +375,9 @@ Partial Class CurveFitConfigurationForm
                             .CurveFitType(i) = 1
                             .NumCurveFitConsts(i) = 1
                             For j = 0 To 4
-                                .PropertyConstant(i, j) = 0
+                                .CurveFitConstant(i, j) = 0
                             Next j
-                            .PropertyConstant(i, 0) = CSingle(TXT_MaterialDensity.Text, False, False)
+                            .CurveFitConstant(i, 0) = CSingle(TXT_MaterialDensity.Text, False, False)
 
                     End Select
 

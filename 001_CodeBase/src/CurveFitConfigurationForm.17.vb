@@ -718,4 +718,47 @@ Partial Friend Class CurveFitConfigurationForm
             .Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpBackColor, 1, 1, .Rows - 1, 1) = OptionalColor
         End With
     End Sub
+
+    ''' <summary>
+    ''' Fills the controls of the fluid being edited (mvarFluidObj) that XferFluidDataFromForm
+    ''' reads besides the data grids: the name, the temperature limits, the pressures of the
+    ''' enthalpy and density table curves with their units, and the reference enthalpy.
+    ''' </summary>
+    Private Sub LoadEditFluidData()
+        Dim j As Integer
+        Dim Found As Boolean
+
+        If EXE_Mode Then On Error Resume Next
+
+        With mvarFluidObj
+            TXT_Name.Text = .FluidName
+            If .IndependentVariableType = CFluid.independentVariableTypeEnum.independentVariableTemperature Then
+                TXT_MaxTemp.Text = ToSTR(.MaxTemp)
+                TXT_MinTemp.Text = ToSTR(.MinTemp)
+            End If
+
+            Me.SetupPressEnthGrid()
+            For j = 0 To .NumPressure_EnthalpyCurves - 1
+                GRD_PressEnthalpy.TextMatrix(j + 1, 1) = ToSTR(.EnthalpyTablePressurePoint(j))
+            Next j
+            If UnitsExist(.Pressure_EnthalpyUnits) Then Found = Change_ComboBox_ListIndex(CMB_PressEnthUnits, .Pressure_EnthalpyUnits, False, False, False)
+
+            Me.SetupPressDensityGrid()
+            For j = 0 To .NumPressure_DensityCurves - 1
+                GRD_PressDensity.TextMatrix(j + 1, 1) = ToSTR(.DensityTablePressurePoint(j))
+            Next j
+            If UnitsExist(.Pressure_DensityUnits) Then Found = Change_ComboBox_ListIndex(CMB_PressDensityUnits, .Pressure_DensityUnits, False, False, False)
+
+            ' A reference temperature of -99999 means none is given.
+            TXT_RefTemp.Text = ""
+            TXT_RefEnthalpy.Text = ""
+            If .RefTemp <> -99999 And UnitsExist(.RefEnthalpyUnits) Then
+                If Change_ComboBox_ListIndex(CMB_RefEnthalpyUnits, .RefEnthalpyUnits, False, False, False) Then
+                    TXT_RefTemp.Text = ToSTR(.RefTemp)
+                    TXT_RefEnthalpy.Text = ToSTR(.RefEnthalpy)
+                End If
+            End If
+        End With
+
+    End Sub
 End Class

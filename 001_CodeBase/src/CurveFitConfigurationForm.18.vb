@@ -779,4 +779,224 @@ Partial Friend Class CurveFitConfigurationForm
 
     End Function
 
+
+    ''' <summary>
+    ''' Fills the name, the temperature limits and the density of a pipe material that already has
+    ''' physical properties (mvarMaterialObj), the controls XferPipeMaterialDataFromForm reads
+    ''' besides the grid: the density is property 0's single constant, in its units.
+    ''' </summary>
+    Private Sub LoadEditPipeData()
+        Dim Found As Boolean
+
+        If EXE_Mode Then On Error Resume Next
+
+        With mvarMaterialObj
+            TXT_Name.Text = .Name
+            TXT_MaxTemp.Text = ToSTR(.MaxTemp)
+            TXT_MinTemp.Text = ToSTR(.MinTemp)
+
+            TXT_MaterialDensity.Text = ""
+            If UnitsExist(.PropertyUnits(0)) Then
+                Found = Change_ComboBox_ListIndex(CMB_MaterialDensityUnits, .PropertyUnits(0), False, False, False)
+                If Found Then TXT_MaterialDensity.Text = ToSTR(.CurveFitConstVal(0, 0))
+            End If
+        End With
+
+    End Sub
+
+    ''' <summary>
+    ''' Opens the form on the physical properties of an insulation (the insulation list's edit and
+    ''' new buttons): the temperature and thermal conductivity columns with their raw data, units
+    ''' and curve fit, and the name, temperature limits and density boxes. With LocalEditMode the
+    ''' insulation's stored data is loaded; a new insulation starts empty.
+    ''' XferInsulationDataFromForm stores the form back.
+    ''' </summary>
+    Public Sub ShowInsulationPropertyData(ByRef SourceForm As System.Windows.Forms.Form, ByRef SourceInsulationObj As CInsulation, ByVal LocalEditMode As Boolean)
+        If EXE_Mode Then On Error Resume Next
+
+        Dim DataIndex As Integer, col As Integer, i As Integer
+        Dim DefaultUnitName As String
+        Dim RawDataTable As CRawDataSet
+        Dim Found As Boolean
+
+        System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
+        Me.HelpContextID = 526
+
+        LoadFormControls()
+
+        ClearGraphs()
+
+        LoadFlag = True
+
+        mvarInsulationObj = Nothing
+        mvarInsulationObj = New CInsulation
+
+        PumpConfigDataStatus = ConfigStatus.statusNONE
+
+        OPT_ConfigurationMethod_Simple.Checked = True
+
+        mvarFormUsageType = formusageEnum.formusageInsulationProperties
+        mvarConfigType = pumpconfigtype.configOther
+        mvarCurrentConfig = 0
+
+        ' Columns: 0 the count, 1 the temperature, 2 the thermal conductivity (property 1, the
+        ' insulation's curve fit property).
+        NumDataCols = 2
+
+        ReDim ColDataType(NumDataCols)
+        ReDim ColEditType(NumDataCols)
+        ReDim ColUnitFamily(NumDataCols)
+        ReDim ColUnits(NumDataCols)
+        ReDim ColCurveFitConstants(NumDataCols)
+
+        ReDim ColDependantType(NumDataCols)
+        ReDim ColYRawDataIndex(NumDataCols)
+        ReDim ColPropertyObjIndex(NumDataCols)
+
+        For i = 1 To NumDataCols
+            ColCurveFitConstants(i).NumConstants = 0
+            ColCurveFitConstants(i).CurveFitType = curvefittypeEnums.curvefittypePolynomial
+            ReDim ColCurveFitConstants(i).ConstVal(4)
+        Next i
+
+        col = 0
+        ColDataType(col) = colDataTypeEnum.colDataTypeCount
+        ColEditType(col) = colEditTypeEnum.colEditFixed
+        ColDependantType(col) = colDependantTypeEnum.colNotCurveFit
+        ColYRawDataIndex(col) = -1
+        ColPropertyObjIndex(col) = -1
+
+        col = col + 1
+        ColDataType(col) = colDataTypeEnum.colDataTypeTemperature
+        ColEditType(col) = colEditTypeEnum.colEditYes
+        ColUnitFamily(col) = TEMPERATURE_UNITS
+        ColDependantType(col) = colDependantTypeEnum.colIndependantX
+        ColYRawDataIndex(col) = 0
+        ColPropertyObjIndex(col) = -1
+
+        col = col + 1
+        ColDataType(col) = colDataTypeEnum.colDataTypeThermalConductivity
+        ColEditType(col) = colEditTypeEnum.colEditYes
+        ColUnitFamily(col) = CONDUCTIVITY_UNITS
+        ColDependantType(col) = colDependantTypeEnum.colDependantY
+        ColYRawDataIndex(col) = 1
+        ColPropertyObjIndex(col) = 1
+
+        NumDataCharts = 1
+        ReDim DataChartDefinition(NumDataCharts - 1)
+        With DataChartDefinition(0)
+            .ChartOrder = 0
+            .NumYCols = 1
+            ReDim .YCol(.NumYCols)
+            ReDim .YOnRight(.NumYCols)
+            ReDim .YDataOnly(.NumYCols)
+            ReDim .ShowYAxisText(.NumYCols)
+
+            .XCol = 1 'this is temperature
+            .YCol(1) = 2
+            .YOnRight(1) = False
+            .YDataOnly(1) = False
+            .ShowYAxisText(1) = True
+
+            .TabCaption = GetColDataTypeStringForCol(.YCol(1), False)
+            .Title = ""
+        End With
+
+        Me.Width = 650
+        Me.Height = 550
+        Me.MinimumSize = New System.Drawing.Size(New System.Drawing.Point(485, 450))
+        GRD_Data.FrozenRows = 2
+        FirstDataRowOffset = GRD_Data.FrozenRows
+
+        SizeGrid(True, True)
+
+        ArrangeForm()
+
+        Me.Text = "Insulation Physical Properties"
+
+        UNITS.Load_Density_Units(CMB_MaterialDensityUnits)
+
+        OriginalCustomIndex = 0
+        RawDataObj = Nothing
+        RawDataObj = New CRawDataSet
+
+        If LocalEditMode Then
+            mvarInsulationObj.CopyMeFromPhysicalProperties(SourceInsulationObj)
+            mvarInsulationObj.Name = SourceInsulationObj.Name
+
+            With mvarInsulationObj
+                TXT_Name.Text = .Name
+                TXT_MaxTemp.Text = ToSTR(.MaxTemp)
+                TXT_MinTemp.Text = ToSTR(.MinTemp)
+                ' The density is property 0's single constant, in its units.
+                TXT_MaterialDensity.Text = ""
+                If UnitsExist(.PropertyUnits(0)) Then
+                    Found = Change_ComboBox_ListIndex(CMB_MaterialDensityUnits, .PropertyUnits(0), False, False, False)
+                    If Found Then TXT_MaterialDensity.Text = ToSTR(.CurveFitConstant(0, 0))
+                End If
+            End With
+
+            If Not SourceInsulationObj.RawDataSet Is Nothing And SourceInsulationObj.NumRawDataSets > 0 Then
+                RawDataTable = SourceInsulationObj.RawDataSet
+                For DataIndex = 1 To RawDataTable.NumDataPoints
+                    GRD_Data.TextMatrix(DataIndex + FirstDataRowOffset, 1) = CStr(RawDataTable.XValue(DataIndex))
+                    For col = 2 To NumDataCols
+                        If ColYRawDataIndex(col) > 0 And ColYRawDataIndex(col) <= RawDataTable.NumYGroups Then
+                            If RawDataTable.YValue(DataIndex, ColYRawDataIndex(col)) > GetSpecialOutputFlags(0, True) Then
+                                GRD_Data.TextMatrix(DataIndex + FirstDataRowOffset, col) = CStr(RawDataTable.YValue(DataIndex, ColYRawDataIndex(col)))
+                            Else
+                                GRD_Data.TextMatrix(DataIndex + FirstDataRowOffset, col) = ""
+                            End If
+                        End If
+                    Next col
+                Next DataIndex
+                RawDataTable = Nothing
+                RawDataObj.CopyMeFrom(SourceInsulationObj.RawDataSet)
+            End If
+        Else
+            TXT_Name.Text = ""
+        End If
+
+        ' The units of each column: the insulation's own, else the preferred units of the family.
+        For col = 1 To NumDataCols
+            GRD_Data.Cell(CellPropertySettings.flexcpText, 1, col) = GetColDataTypeStringForCol(col, False)
+            If col = 1 Then
+                DefaultUnitName = mvarInsulationObj.TemperatureUnits
+            Else
+                DefaultUnitName = mvarInsulationObj.PropertyUnits(ColPropertyObjIndex(col))
+            End If
+            If Not UnitsExist(DefaultUnitName) Then DefaultUnitName = COMPDATA.ParameterData.PreferredUnits(ColUnitFamily(col))
+            GRD_Data.Cell(CellPropertySettings.flexcpText, 2, col) = DefaultUnitName
+            ColUnits(col) = DefaultUnitName
+        Next col
+
+        ' The curve fit constants of the conductivity.
+        With mvarInsulationObj
+            For col = 2 To NumDataCols
+                ColCurveFitConstants(col).CurveFitType = .CurveFitType(ColPropertyObjIndex(col))
+                LST_CurveFitType.SelectedIndex = LST_CurveFitType.AFTListGetIndex(ColCurveFitConstants(col).CurveFitType)
+                For i = 0 To 4
+                    ColCurveFitConstants(col).ConstVal(i) = 0.0#
+                Next i
+                ColCurveFitConstants(col).NumConstants = .NumCurveFitConsts(ColPropertyObjIndex(col))
+                For i = 0 To .NumCurveFitConsts(ColPropertyObjIndex(col)) - 1
+                    ColCurveFitConstants(col).ConstVal(i) = .CurveFitConstant(ColPropertyObjIndex(col), i)
+                Next i
+            Next col
+        End With
+
+        DisplayConstants()
+        UpdateGraph(-1)
+        LoadCurveFitComponents()
+        ItemSelectedToFitCurve(ColDataType(2)) = True
+
+        LoadFlag = False
+
+        UpdateEqn()
+        SetConstantGridHeaders()
+        ColorDataGridOptionalColumns()
+        SizeGridGeneric(GRD_Data, 20, 0, False, False)
+        System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+
+    End Sub
 End Class

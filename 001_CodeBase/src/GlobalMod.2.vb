@@ -1651,6 +1651,15 @@ Module GlobalMod
         annotateRefresh
     End Enum
     
+    ''' <summary>
+    ''' Positions of an assigned flow junction's flow (CJctFlowKnown.Position): 0 inflow and 1
+    ''' outflow at the end of its one pipe. Positions from AssignedFlowIntoJunctionFlag up would put
+    ''' the flow into a junction of several pipes, which this program has none of.
+    ''' </summary>
+    Public Enum AssignedFlowPositionValues
+        AssignedFlowIntoJunctionFlag = 2
+    End Enum
+    
     Public Enum appNumbers
         appNumberCurrent = 0
         appNumberFathom

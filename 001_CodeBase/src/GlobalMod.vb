@@ -528,4 +528,12 @@ Partial Module GlobalMod
         fluidTypeBayer = 4
     End Enum
 
+    ' The system properties' viscosity models as the pipe code names them: the non-Newtonian
+    ' slurry curve scaled up from test data (viscModelConsts.viscNonNewtonianScaleup).
+    Public NotInheritable Class CSystemProperties
+        Public Enum VISCOSITY_MODELS
+            VISC_USE_NSL_CURVE = viscModelConsts.viscNonNewtonianScaleup
+        End Enum
+    End Class
+
 End Module

@@ -1029,8 +1029,11 @@ Partial Friend Class HexForm
             Next Index
             DesignAlertMgr.FillDesignAlertCheckedList(LST_DesignAlerts, 1, False)
             For Index = 1 To .NumDesignAlerts
-                Row = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, .DesignAlertSetID(Index))
-                If Row >= 0 Then LST_DesignAlerts.SetItemChecked(Row, True)
+                ' Only alerts with version 2 or higher are checked in the list.
+                If .DesignAlertVersion(Index) >= 2 Then
+                    Row = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, .DesignAlertSetID(Index))
+                    If Row >= 0 Then LST_DesignAlerts.SetItemChecked(Row, True)
+                End If
             Next Index
         End With
 
@@ -1206,6 +1209,8 @@ Partial Friend Class HexForm
         ' Accepted raw data sets (the loss and the heat rate curves) go to the raw data manager.
         If (TempRawDataObj IsNot Nothing) And TempRawDataOverwrite > 0 Then
             COMPDATA.SetRawData(TempRawDataObj, TempRawDataOverwrite)
+            ' Mode 3 moves every reference of the old data set to this one.
+            If TempRawDataOverwrite = 3 Then COMPDATA.RawDataManager.UpdateDataForAllReferences(FormJctObj, 1, FormJctObj.RawDataFileName, TempRawDataObj.RefKey, 0)
             FormJctObj.RawDataFileName = TempRawDataObj.RefKey
         End If
         If (TempHeatRawDataObj IsNot Nothing) And TempHeatRawDataOverwrite > 0 Then

@@ -58,7 +58,7 @@ Partial Module JUNCTION
                 mRawDataObj = SpecForm.cTempRawDataObj
             ElseIf Not EmptyString(LocalJctObj.RawDataFileName) Then
                 mintRawDataIndex = RawDataManager.GetDataSetIndex(LocalJctObj.RawDataFileName)
-                mRawDataObj = RawDataManager.Item(mintRawDataIndex)
+                mRawDataObj = RawDataManager.RawDataSet(mintRawDataIndex)
                 ' This is set True without checking the point count, unlike the temporary set
                 ' above.
                 mblnRawDataExists = mbytOK

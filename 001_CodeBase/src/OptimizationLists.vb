@@ -1,7 +1,7 @@
 Option Explicit On
 ''' <summary>
 ''' Fills the property windows' sizing lists from the project's pump lists, control valve lists
-''' and pipe size ranges, and the link combos from the pipes and control valves of the model.
+''' and pipe size ranges, and the link combos from the pipes, pumps and control valves of the model.
 ''' Each list item's value is the index of its entry (or the tag of the linked object).
 ''' </summary>
 Partial Module Optimization
@@ -61,6 +61,24 @@ Partial Module Optimization
         LocalCombo.BindStart()
         For i = 1 To MaxJctIndex
             If JctObj(i).JctType = 9 Then
+                LocalCombo.AFTListAdd(JctObj(i).NumberAndName(False, 1, False), JctObj(i).Number)
+            End If
+        Next i
+        LocalCombo.BindEnd()
+        LocalCombo.SelectedIndex = -1
+
+    End Sub
+
+    ''' <summary>
+    ''' The pumps of the model a pump can be linked to, as "number (name)", value = the pump's tag
+    ''' (what LinkData stores).
+    ''' </summary>
+    Public Sub LoadPumpLinkList(ByRef LocalCombo As AFTComboBox)
+        Dim i As Integer
+
+        LocalCombo.BindStart()
+        For i = 1 To MaxJctIndex
+            If JctObj(i).JctType = JunctionTypeEnum.PUMP Then
                 LocalCombo.AFTListAdd(JctObj(i).NumberAndName(False, 1, False), JctObj(i).Number)
             End If
         Next i

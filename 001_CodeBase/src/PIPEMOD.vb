@@ -1518,7 +1518,7 @@ Module PIPEMod
 				If LossQuantity = 0 Then
 					ArraySize += 1
 					ReDim Preserve PrintString(ArraySize)
-					PrintString(ArraySize) = Space(5) & COMPDATA.AddLossMgr.GetAddLossCatText(CAddLoss.addlossCatEnum.addlossCatSpecialDS, SpDsAddLossObj.LossID(j)) & ":"
+					PrintString(ArraySize) = Space(5) & COMPDATA.AddLossMgr.GetAddLossCatText(CAddLoss.addlossCatEnum.addlossCatSpecial, SpDsAddLossObj.LossID(j)) & ":"
 				End If
 				LossAddLoss = SpDsAddLossObj.CalcSpecialAddLoss(j)
 				K_As_String = LossAddLoss.ToString("###0.00")
@@ -1546,7 +1546,7 @@ Module PIPEMod
 				If LossQuantity = 0 Then
 					ArraySize += 1
 					ReDim Preserve PrintString(ArraySize)
-					PrintString(ArraySize) = Space(5) & COMPDATA.AddLossMgr.GetAddLossCatText(CAddLoss.addlossCatEnum.addlossCatSpecialDS, varvDsAddLossObj.LossID(j)) & ":"
+					PrintString(ArraySize) = Space(5) & COMPDATA.AddLossMgr.GetAddLossCatText(CAddLoss.addlossCatEnum.addlossCatSpecial, varvDsAddLossObj.LossID(j)) & ":"
 				End If
 				LossAddLoss = varvDsAddLossObj.CalcSpecialAddLoss(j)
 				K_As_String = LossAddLoss.ToString("###0.00")
@@ -1679,7 +1679,7 @@ Module PIPEMod
 			' category headers holding minus the category, 0 is no category, and positives are
 			' AddLossItem indices.
 			If Index < -9000 Then
-				Category = CAddLoss.addlossCatEnum.addlossCatSpecialDS
+				Category = CAddLoss.addlossCatEnum.addlossCatSpecial
 			ElseIf Index < 0 Then
 				Category = -Index
 			ElseIf Index = 0 Then
@@ -1694,20 +1694,22 @@ Module PIPEMod
 			Case -1
 				' No selection or an unknown category shows tab 0.
 				NewTabIndex = 0
-			Case CAddLoss.addlossCatEnum.addlossCatSpecialDS
+			Case CAddLoss.addlossCatEnum.addlossCatSpecial
 				NewTabIndex = 5
 			Case CAddLoss.addlossCatEnum.addlossCatElbow
 				NewTabIndex = 1
-			Case CAddLoss.addlossCatEnum.addlossCatSquareBend
-				NewTabIndex = 2
 			Case CAddLoss.addlossCatEnum.addlossCatValve
-				NewTabIndex = 3
+				NewTabIndex = 2
 			Case CAddLoss.addlossCatEnum.addlossCatChkValve
+				NewTabIndex = 3
+			Case CAddLoss.addlossCatEnum.addlossCatOrifice
 				NewTabIndex = 4
-			Case CAddLoss.addlossCatEnum.addlossCatSt_Fitt
+			Case CAddLoss.addlossCatEnum.addlossCatEntExit
 				NewTabIndex = 6
-			Case CAddLoss.addlossCatEnum.addlossCatVariable
+			Case CAddLoss.addlossCatEnum.addlossCatOther
 				NewTabIndex = 7
+			Case CAddLoss.addlossCatEnum.addlossCatFlange
+				NewTabIndex = 8
 		End Select
 		AddLossPipeForm.TAB_Losses.TabIndex = NewTabIndex
 	End Sub

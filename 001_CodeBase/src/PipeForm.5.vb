@@ -410,7 +410,7 @@ Partial Friend Class PipeForm
             ' This is skipped while LoadFlag is set, so loaded values survive.
             If LoadFlag = False Then
                 With FormPipeObj
-                    .ClearHTResistance(pipeEnum.Insulation)
+                    .ClearHTResistance(InsulationIndex)
 
                     .ClearHTResistance(pipeEnum.Jacket)
 

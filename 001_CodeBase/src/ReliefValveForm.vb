@@ -58,6 +58,8 @@ Friend Partial Class ReliefValveForm
     ''' on its first load.
     ''' </summary>
     Public RENVEVIAListBoxesInitialized As Boolean
+    ' Set by Dispose once the form is being disposed.
+    Private bw As Boolean
 
     ''' <summary>
     ''' Dim at class level makes this field Private. It holds 0 until it is assigned.

@@ -553,7 +553,8 @@ Partial Friend Class ScreenForm
 
     End Sub
     Private Sub BTN_Help_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Help.Click
-        Get_Help(Help.Curve_Fit_Junction_Spec)
+        ' The help topics have no page of this window's own: the help file opens at its contents.
+        HelpSource.AFTHelp(HelpSource.HelpEnum.CurrentHelpID).OpenHelpFile()
     End Sub
 
 #End Region

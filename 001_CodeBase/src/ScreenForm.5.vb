@@ -117,7 +117,7 @@ Partial Friend Class ScreenForm
                 ' updated.
                 OPT_Loss_ConstantK_CheckedChanged(OPT_Loss_KConstant, New System.EventArgs())
                 ' The magnitude check runs only when a flow area was loaded.
-                If Len(TXT_FlowArea.Text) > 0 Then CheckParameterMagnitude(Me.TXT_FlowArea, "Flow Area", 0, CheckAbove, 0, CheckAboveEq, CheckResult, False)
+                If Len(TXT_FlowArea.Text) > 0 Then CheckParameterMagnitude(Me.TXT_FlowArea, "Flow Area", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, CheckResult, False)
             End If
 
             With FormJctObj.JScreen.LossMultipliers

@@ -22,6 +22,7 @@ Partial Module SolveMod
         kEnthalpy
         kViscosity
         kPressureGradient
+        kHeatRate
     End Enum
 
     ''' <summary>
@@ -59,6 +60,8 @@ Partial Module SolveMod
                 F = Convert_To_lbm_p_sec_ft(Units)
             Case ValueKindEnum.kPressureGradient
                 F = Convert_To_PsiaPerFt(Units)
+            Case ValueKindEnum.kHeatRate
+                F = Convert_To_Btu_p_s(Units)
             Case Else
                 Return Value
         End Select
@@ -193,6 +196,10 @@ Partial Module SolveMod
                 Case JctOutputParameters.OUT_JCT_ELEV_IN : Kind = ValueKindEnum.kLength : Return z1
                 Case JctOutputParameters.OUT_JCT_ELEV_OUT : Kind = ValueKindEnum.kLength : Return z2
                 Case JctOutputParameters.OUT_JCT_K : Return .K
+                Case JctOutputParameters.OUT_JCT_HEAT_RATE : Kind = ValueKindEnum.kHeatRate : Return .MdotThru * Cp * (.TStagOut - .TStagIn)
+                'a steady solution accumulates nothing at a junction
+                Case JctOutputParameters.OUT_JCT_MASS_FLOW_ACC, JctOutputParameters.OUT_JCT_M_THRU_ACC : Kind = ValueKindEnum.kMassFlow : Return 0
+                Case JctOutputParameters.OUT_JCT_VOL_FLOW_ACC, JctOutputParameters.OUT_JCT_Q_THRU_ACC : Kind = ValueKindEnum.kVolFlow : Return 0
                 Case JctOutputParameters.OUT_JCT_PAMBIENT_IN : Kind = ValueKindEnum.kPressure : Return GetPAmbientAt(PressureAmbientLocationEnum.UseElevation, 0, 0, CSng(z1), 0)
                 Case JctOutputParameters.OUT_JCT_PAMBIENT_OUT : Kind = ValueKindEnum.kPressure : Return GetPAmbientAt(PressureAmbientLocationEnum.UseElevation, 0, 0, CSng(z2), 0)
                 Case JctOutputParameters.OUT_JCT_SOLUTION_STATUS, JctOutputParameters.OUT_JCT_SPECIAL_COND : Return JctObj(j).SpecialConditionSolver

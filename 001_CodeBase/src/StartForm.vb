@@ -472,7 +472,7 @@ Friend Class StartForm
                                 If WFluidNum <= NumRecentFluids Then
                                     Dim FluidString As String = RecentFluidList(WFluidNum).FluidString
                                     'and set up the fluid
-                                    CurFluid.ParseData(FluidString, False, False)
+                                    CurFluid.ParseData(FluidString)
 
                                     TestFLuid = True
                                 End If

@@ -113,12 +113,6 @@ Partial Friend Class SystemPropertiesForm_Arrow
 	Private Const FormUsageSystemProperties As Integer = 0
 	Private Const FormUsageNewAnalysis As Integer = 1
 	
-	' Values of SystemData.DatabaseSource; they are the Tags of the OPT_Database_ options.
-	Private Enum DatabaseSourceEnum
-		AFTFluidDatabase = 1
-		ChempakDatabase = 2
-		SteamTables = 4
-	End Enum
 	Private Const DataBaseSourceGPSA As Integer = DatabaseSourceEnum.AFTFluidDatabase
 	Private Const DataBaseSourceChempak As Integer = DatabaseSourceEnum.ChempakDatabase
 	Private Const DataBaseSourceASME As Integer = DatabaseSourceEnum.SteamTables

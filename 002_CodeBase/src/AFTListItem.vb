@@ -51,6 +51,14 @@ Friend Class AFTListItem
         End Set
     End Property
 
+    'The name the item stands for (a unit, a parameter), whatever text it shows. The items hold one
+    'name only, so it is the displayed name.
+    Friend ReadOnly Property InternalName() As String
+        Get
+            Return Name
+        End Get
+    End Property
+
 
     'Now Define whether or not you want to display the value for the object.
     'Here I only want to display the Name not the value. The Value field is private to the code.

@@ -45,6 +45,10 @@ Friend Module PipeNet
         Assert.Equal("", Api.AFTAPIAddJctByCoords(JunctionTypeEnum.PRESSURE_KNOWN, 1, 100, 100))
         Assert.Equal("", Api.AFTAPIAddJctByCoords(JunctionTypeEnum.PRESSURE_KNOWN, 2, 400, 100))
         Assert.Equal("", Api.AFTAPIAddPipe(1, 1, 2))
+        ' The workspace joins pipe ends lying on junction icons to those junctions.
+        AutoConnectAll(False)
+        Assert.Equal(JctIndexFromTag(1), PipeObj(1).UpstreamJctIndex)
+        Assert.Equal(JctIndexFromTag(2), PipeObj(1).DownstreamJctIndex)
         For Each Jct As Object() In {New Object() {1, 14.8!}, New Object() {2, 14.7!}}
             With JctObj(JctIndexFromTag(CInt(Jct(0))))
                 .JPresKnown.Pressure = CSng(Jct(1))
