@@ -297,7 +297,9 @@ Partial Module COMPDATA
                                 modelText &= vbCrLf & "Constants Source = User Entered"
                             End If
                             If ViscosityData.NSLDataUsed <> 0 Then
-                                If ViscosityData.NSLRawDataType = 1 Then
+                                ' This program's rheological tables hold tube flow data only (the shear
+                                ' rate column is 8V/D), so the shear rheometer text is never chosen.
+                                If False Then
                                     modelText &= vbCrLf & "Rheological Data Type = Shear Rheometer (du/dy)"
                                 Else
                                     modelText &= vbCrLf & "Rheological Data Type = Tube Flow (8V/D)"
@@ -332,7 +334,9 @@ Partial Module COMPDATA
                                 modelText &= vbCrLf & "Constants Source = User Entered"
                             End If
                             If ViscosityData.NSLDataUsed <> 0 Then
-                                If ViscosityData.NSLRawDataType = 1 Then
+                                ' This program's rheological tables hold tube flow data only (the shear
+                                ' rate column is 8V/D), so the shear rheometer text is never chosen.
+                                If False Then
                                     modelText &= vbCrLf & "Rheological Data Type = Shear Rheometer (du/dy)"
                                 Else
                                     modelText &= vbCrLf & "Rheological Data Type = Tube Flow (8V/D)"

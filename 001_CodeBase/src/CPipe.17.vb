@@ -252,7 +252,7 @@ Partial Friend Class CPipe
         Dim pRV As CJctReliefValve
 
         Dim i As Integer
-        For i = 1 To NumberOfComponentTypes(ComponentType.RELIEFVALVE)
+        For i = 1 To NumberOfComponentTypes(JunctionTypeEnum.RELIEF_VALVE)
             pRV = JctReliefValve(i).JReliefValve
             ' Only relief valves that use remote sensing store a pipe number, so only those are
             ' renumbered.

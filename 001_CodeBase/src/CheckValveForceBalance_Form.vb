@@ -608,6 +608,35 @@ Partial Public Class CheckValveForceBalance_Form
 
     End Sub
 
+    ''' <summary>
+    ''' Sets the diagram bitmaps before UpdateValvePicture draws its layers. The two bases are fresh
+    ''' copies of the program's swing check valve picture, so every update starts from the plain
+    ''' diagram. The program holds no separate pictures for the highlight layers, so each layer is a
+    ''' transparent bitmap of the diagram's size, made once.
+    ''' </summary>
+    Private Sub SetValveBitmaps()
+        Dim ValvePicture As Bitmap = My.Resources.swing_check_valve
+
+        DiagBase = New Bitmap(ValvePicture)
+        DiagBaseCW = New Bitmap(ValvePicture)
+
+        If DiagLength Is Nothing Then DiagLength = New Bitmap(ValvePicture.Width, ValvePicture.Height)
+        If DiagArea Is Nothing Then DiagArea = New Bitmap(ValvePicture.Width, ValvePicture.Height)
+        If DiagWeight Is Nothing Then DiagWeight = New Bitmap(ValvePicture.Width, ValvePicture.Height)
+        If DiagInertia Is Nothing Then DiagInertia = New Bitmap(ValvePicture.Width, ValvePicture.Height)
+        If DiagTheta Is Nothing Then DiagTheta = New Bitmap(ValvePicture.Width, ValvePicture.Height)
+        If DiagSpring Is Nothing Then DiagSpring = New Bitmap(ValvePicture.Width, ValvePicture.Height)
+        If DiagTorqueForce Is Nothing Then DiagTorqueForce = New Bitmap(ValvePicture.Width, ValvePicture.Height)
+        If DiagAlpha Is Nothing Then DiagAlpha = New Bitmap(ValvePicture.Width, ValvePicture.Height)
+        If DiagSpringInputs Is Nothing Then DiagSpringInputs = New Bitmap(ValvePicture.Width, ValvePicture.Height)
+        If DiagWeightCW Is Nothing Then DiagWeightCW = New Bitmap(ValvePicture.Width, ValvePicture.Height)
+        If DiagBeta Is Nothing Then DiagBeta = New Bitmap(ValvePicture.Width, ValvePicture.Height)
+        If DiagInertiaCW Is Nothing Then DiagInertiaCW = New Bitmap(ValvePicture.Width, ValvePicture.Height)
+        If DiagLengthCW Is Nothing Then DiagLengthCW = New Bitmap(ValvePicture.Width, ValvePicture.Height)
+        If DiagCWRefs Is Nothing Then DiagCWRefs = New Bitmap(ValvePicture.Width, ValvePicture.Height)
+        If DiagBaseRefs Is Nothing Then DiagBaseRefs = New Bitmap(ValvePicture.Width, ValvePicture.Height)
+    End Sub
+
 #End Region 'Form Code
 
 End Class

@@ -14,4 +14,31 @@ Partial Module CommonControls
         If Text.Length > 0 Then Clipboard.SetText(Text.ToString())
     End Sub
 
+    ' Writes a tree to a text file the user picks (Title on the dialog), a line a node in tree
+    ' order: its full path with FullPath, else its text indented by Indent spaces a level.
+    Friend Sub SaveTreeToFile(ByVal Tree As TreeView, ByVal Indent As Integer, ByVal FullPath As Boolean, ByVal Title As String)
+        Dim Lines As New List(Of String)
+        Using Dlg As New SaveFileDialog
+            Dlg.Title = Title
+            Dlg.Filter = "Text Files (*.txt)|*.txt|All Files (*.*)|*.*"
+            If Dlg.ShowDialog() <> DialogResult.OK Then Exit Sub
+            AddTreeLines(Tree.Nodes, Indent, FullPath, Lines)
+            IO.File.WriteAllLines(Dlg.FileName, Lines)
+        End Using
+    End Sub
+
+    Private Sub AddTreeLines(ByVal Nodes As TreeNodeCollection, ByVal Indent As Integer, ByVal FullPath As Boolean, ByVal Lines As List(Of String))
+        For Each Node As TreeNode In Nodes
+            Lines.Add(If(FullPath, Node.FullPath, Space(Indent * Node.Level) & Node.Text))
+            AddTreeLines(Node.Nodes, Indent, FullPath, Lines)
+        Next
+    End Sub
+
+    ' Frees the controls of a closing form at once rather than when the collector gets to them.
+    Friend Sub DisposeControls(ByVal Frm As Control)
+        For i As Integer = Frm.Controls.Count - 1 To 0 Step -1
+            Frm.Controls(i).Dispose()
+        Next i
+    End Sub
+
 End Module

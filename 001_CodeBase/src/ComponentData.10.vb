@@ -426,56 +426,5 @@ ErrHandler:
         LocalGuideSettings.GuideThridLevelTileBackColor = SystemColors.GradientInactiveCaption
     End Sub
 
-    Friend Sub ChangeMaxAllowedDataPoints(ByRef grd As C1FlexGridClassic, ThisForm As Form)
-        Dim LocFrm As General_Textbox_Form
-        Dim NewMaxAllowedRows As Integer
-        Dim OldStartRow As Integer
-        Dim OldEndRow As Integer
-        Dim RetVal As Integer
-
-        LocFrm = New General_Textbox_Form
-        With LocFrm
-
-            ' Stored limits below 50 are shown as 100. The check below still compares against the
-            ' stored value, so accepting the suggested 100 counts as an increase.
-            If GeneralPref.MaxDataPointsInTables >= 50 Then
-                .TXT_Name.Text = GeneralPref.MaxDataPointsInTables.ToString
-            Else
-                .TXT_Name.Text = "100"
-            End If
-            .Text = "Change Maximum Allowed Data Points"
-            .LBL_Header.Text = "Maximum Data Points (current = " + GeneralPref.MaxDataPointsInTables.ToString + "):"
-            .OnlyNumericData = True
-            .OnlyPositiveNoneZero = True
-        End With
-
-        LocFrm.ShowDialog(ThisForm)
-
-        If LocFrm.DialogResult = System.Windows.Forms.DialogResult.OK Then
-            ' An empty entry leaves the grid and the preference unchanged.
-            If Not String.IsNullOrEmpty(LocFrm.TXT_Name.Text) Then
-                NewMaxAllowedRows = CommonNumbers.CInteger(LocFrm.TXT_Name.Text, False)
-                ' Only a larger number takes effect. An equal value does nothing, and a smaller
-                ' one is refused with a message, so the preference can never be lowered from here.
-                If NewMaxAllowedRows > GeneralPref.MaxDataPointsInTables Then
-                    'this is the increase existing data row case
-                    OldEndRow = grd.Rows - GeneralPref.MaxDataPointsInTables
-                    OldStartRow = grd.Rows - OldEndRow
-
-                    CommonControls.ResetMaxGridRowsOnDataLoad(grd, NewMaxAllowedRows, OldEndRow, False)
-
-                    'now update to user setting file for future uses
-                    GeneralPref.MaxDataPointsInTables = NewMaxAllowedRows
-                    ' The INI file is written only on this increase path, so the stored preference
-                    ' and GeneralPref stay in step only when the limit grows.
-                    RetVal = Common_Mod.WritePrivateProfileString("General Preferences", "MaxDataPointsInTables", CStr(NewMaxAllowedRows), GlobalDeclarations.INI_FileName)
-                ElseIf NewMaxAllowedRows < GeneralPref.MaxDataPointsInTables Then
-                    'cannot do this because you need to eliminate records or Data Sets in the firsat cases.
-                    Dim myMsg As String = "The number of allowed data points cannot be reduced at this point. Please select User Options on the Tools menu and then select Other under the General category."
-                    Common_Mod.ShowMessage(myMsg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing, -1, MessageBoxDefaultButton.Button1, Nothing)
-                End If
-            End If
-        End If
-    End Sub
 
 End Module

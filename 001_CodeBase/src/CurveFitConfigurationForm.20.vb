@@ -459,8 +459,10 @@ Partial Friend Class CurveFitConfigurationForm
                     If UnitsExist(.PropertyUnits(j)) Then
                         ' The same fit type is applied to every property.
                         .CurveFitType(j) = getCurveType()
+                        ' Fits with constants: the polynomial and, as elsewhere on this form, the
+                        ' fluid polynomial (a straight line is a first-order polynomial here).
                         Select Case .CurveFitType(j)
-                            Case GlobalMod.curvefittypeEnums.curvefittypePolynomial, GlobalMod.curvefittypeEnums.curvefittypeLinear
+                            Case GlobalMod.curvefittypeEnums.curvefittypePolynomial, GlobalMod.curvefittypeEnums.curvefittypePolynomialFluid
                                 .NumCurveFitConsts(j, -1) = ColCurveFitConstants(col).NumConstants
 
                                 ' Table properties span ten consecutive grid columns starting at

@@ -325,4 +325,86 @@ Partial Friend Class CurveFitConfigurationForm
         End With
 
     End Sub
+
+    ''' <summary>
+    ''' Power-law slurry fit, after the log-log fit gave the slope n: points 1 to NumPoints of X and
+    ''' Y hold Log(8V/D) and Log(Tau). X becomes Log(8V/D*(1+3n)/4n), so the refit's intercept is
+    ''' Log(K). The grid's derived columns are filled to match.
+    ''' </summary>
+    Private Sub FillNSLPowerLawColumns(ByVal n As Single, ByVal NumPoints As Integer, ByRef X() As Single, ByRef Y() As Single)
+        Dim LogFactor As Double = System.Math.Log10((1 + 3 * n) / (4 * n))
+        Dim i As Integer
+
+        For i = 1 To NumPoints
+            X(i) = CSng(X(i) + LogFactor)
+        Next i
+
+        Call FillNSLDerivedColumns(n, True)
+    End Sub
+
+    ''' <summary>
+    ''' Bingham plastic slurry fit, after the log-log fit gave the slope n: points 1 to NumPoints of
+    ''' X and Y hold Log(8V/D) and Log(Tau). X becomes 8V/D*(1+3n)/4n and Y Tau, so the straight
+    ''' line refit gives the yield stress Sy as intercept and the rigidity coefficient Rc as
+    ''' slope. The grid's derived columns are filled to match.
+    ''' </summary>
+    Private Sub FillNSLBinghamPlasticColumns(ByVal n As Single, ByVal NumPoints As Integer, ByRef X() As Single, ByRef Y() As Single)
+        Dim Factor As Double = (1 + 3 * n) / (4 * n)
+        Dim i As Integer
+
+        For i = 1 To NumPoints
+            X(i) = CSng(10 ^ X(i) * Factor)
+            Y(i) = CSng(10 ^ Y(i))
+        Next i
+
+        Call FillNSLDerivedColumns(n, False)
+    End Sub
+
+    ''' <summary>
+    ''' Fills the derived columns of the slurry data grid row by row from its 8V/D and Tau
+    ''' columns, for the rows where both are positive numbers (the points of the log-log fit):
+    ''' 8V/D*(1+3n)/4n, as its Log when LogRate, and Log(Tau). Other rows are left blank.
+    ''' </summary>
+    Private Sub FillNSLDerivedColumns(ByVal n As Single, ByVal LogRate As Boolean)
+        Dim RateCol As Integer = GetGridColForDataType(colDataTypeEnum.colDataTypeShearRate)
+        Dim StressCol As Integer = GetGridColForDataType(colDataTypeEnum.colDataTypeShearStress)
+        Dim DerivedRateCol As Integer = GetGridColForDataType(colDataTypeEnum.colDataTypeLogShearRate)
+        Dim DerivedStressCol As Integer = GetGridColForDataType(colDataTypeEnum.colDataTypeLogShearStress)
+        Dim Factor As Double = (1 + 3 * n) / (4 * n)
+        Dim Row As Integer
+        Dim Rate As Double
+        Dim Stress As Double
+        Dim Valid As Boolean
+
+        If RateCol = 0 Or StressCol = 0 Then Exit Sub
+
+        With GRD_Data
+            For Row = FirstDataRowOffset + 1 To .Rows - 1
+                Valid = IsNumeric(.TextMatrix(Row, RateCol)) And IsNumeric(.TextMatrix(Row, StressCol))
+                If Valid Then
+                    Rate = CommonNumbers.CSingle(.TextMatrix(Row, RateCol), False, False)
+                    Stress = CommonNumbers.CSingle(.TextMatrix(Row, StressCol), False, False)
+                    Valid = (Rate > 0 And Stress > 0)
+                End If
+
+                If DerivedRateCol > 0 Then
+                    If Not Valid Then
+                        .TextMatrix(Row, DerivedRateCol) = ""
+                    ElseIf LogRate Then
+                        .TextMatrix(Row, DerivedRateCol) = ToSTR(CSng(System.Math.Log10(Rate * Factor)))
+                    Else
+                        .TextMatrix(Row, DerivedRateCol) = ToSTR(CSng(Rate * Factor))
+                    End If
+                End If
+
+                If DerivedStressCol > 0 Then
+                    If Valid Then
+                        .TextMatrix(Row, DerivedStressCol) = ToSTR(CSng(System.Math.Log10(Stress)))
+                    Else
+                        .TextMatrix(Row, DerivedStressCol) = ""
+                    End If
+                End If
+            Next Row
+        End With
+    End Sub
 End Class

@@ -340,9 +340,11 @@ Module FLUID
         End If
 
         ' The same pipe-first check applies when the pipe uses the exponential viscosity model.
+        ' This program has no exponential viscosity model (ViscosityModel takes 0 to 4), so the
+        ' model number -1 stands for it and the check never applies.
         If PipeIndex > 0 Then
             If LocalUDT.VariableProperties = 1 Then
-                If PipeObj(PipeIndex).ViscosityData.ViscosityModel = Pipe.ModelEnum.ModelExponential Then
+                If PipeObj(PipeIndex).ViscosityData.ViscosityModel = -1 Then
                     i = PipeObj(PipeIndex).FluidIndex
                     With LocalUDT.ProjectFluid(i)
                         If FluidName = .FluidName And FluidType = .FluidType Then

@@ -100,6 +100,13 @@ Partial Friend Class GeneralComponentForm
 		End If
 	End Sub
 
+	' The NR direct lookup loss model. This form's loss model options are K factor (Tag 1) and
+	' resistance curve (3), neither of them that model, so its value is one GetOption never
+	' returns for FRM_LossModel.
+	Private Enum specwinLossModelEnum
+		specwinLossModelNRDirectLookup = -2
+	End Enum
+
 	Private Sub Transfer_GenComp_Data()
 
 		Dim Str_JctData As String

@@ -830,6 +830,11 @@ Module GlobalMod
         jtypeBoundary_Condition = 112
         jtypeCROSS = 113
         jtypeAIRCOOLER = 114
+        ManualControlValve = 115
+        Transition = 116
+        Welds = 117
+        NodeBreaker = 118
+        Stack = 119
     End Enum
     
     Public Enum LangGroupEnum

@@ -374,24 +374,24 @@ ReadError:
 
 
         ' DBCount keeps running across all three passes, so entries are numbered 1 to n in the
-        ' order Calcs, then Normal or Static, then Ixnevio.
+        ' order engineering, then the cost databases (cost, Means, K-Base), then energy cost.
         DBCount = 0
         For i = NumStaticDatabases + 1 To NumDatabases
-            If DatabaseObj(i).DBCategory = CDatabaseObject.eDBCategory.Calcs Then
+            If DatabaseObj(i).DBCategory = CDatabaseObject.dbcategoryEnum.dbcategoryEngineering Then
                 DBCount = DBCount + 1
                 PrintLine(FileNum, "Database" & CommonStrings.ToSTR(DBCount) & "= " & DatabaseObj(i).BuildDBString())
             End If
         Next i
 
         For i = NumStaticDatabases + 1 To NumDatabases
-            If DatabaseObj(i).DBCategory = CDatabaseObject.eDBCategory.Normal Or DatabaseObj(i).DBCategory = CDatabaseObject.eDBCategory.Static Then
+            If DatabaseObj(i).DBCategory = CDatabaseObject.dbcategoryEnum.dbcategoryCost Or DatabaseObj(i).DBCategory = CDatabaseObject.dbcategoryEnum.dbcategoryMeansCostData Or DatabaseObj(i).DBCategory = CDatabaseObject.dbcategoryEnum.dbcategoryKBaseCostData Then
                 DBCount = DBCount + 1
                 PrintLine(FileNum, "Database" & CommonStrings.ToSTR(DBCount) & "= " & DatabaseObj(i).BuildDBString())
             End If
         Next i
 
         For i = NumStaticDatabases + 1 To NumDatabases
-            If DatabaseObj(i).DBCategory = CDatabaseObject.eDBCategory.Ixnevio Then
+            If DatabaseObj(i).DBCategory = CDatabaseObject.dbcategoryEnum.dbcategoryEnergyCost Then
                 DBCount = DBCount + 1
                 PrintLine(FileNum, "Database" & CommonStrings.ToSTR(DBCount) & "= " & DatabaseObj(i).BuildDBString())
             End If

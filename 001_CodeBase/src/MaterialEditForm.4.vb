@@ -817,4 +817,26 @@ ErrFrm:
         pmattemp = Nothing
     End Sub
 
+    ''' <summary>
+    ''' Gives the form's tab controls the look chosen for the program's windows (the MDI style
+    ''' settings): the outer tabs take the main tab style, tabs inside a tab page the secondary
+    ''' one, and all of them the MDI visual style.
+    ''' </summary>
+    Private Sub SetGeneralTabStyle(ByVal Frm As Control, Optional ByVal Nested As Boolean = False)
+        For Each Ctrl As Control In Frm.Controls
+            Dim Tabs As C1DockingTab = TryCast(Ctrl, C1DockingTab)
+            If Tabs IsNot Nothing Then
+                Tabs.VisualStyle = FORMMenus.MDIStyle
+                If Nested Then
+                    Tabs.TabStyle = FORMMenus.MDISecondaryTabStyle
+                Else
+                    Tabs.TabStyle = FORMMenus.MDIMainTabStyle
+                End If
+                SetGeneralTabStyle(Tabs, True)
+            ElseIf Ctrl.Controls.Count > 0 Then
+                SetGeneralTabStyle(Ctrl, Nested)
+            End If
+        Next
+    End Sub
+
 End Class

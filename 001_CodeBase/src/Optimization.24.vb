@@ -313,6 +313,25 @@ Partial Module Optimization
     End Enum
 
     ''' <summary>
+    ''' The junction power a group sum goal adds up. The steady solver has no pump model, so no
+    ''' junction output gives a power: 0 is a number no JctOutputParameters member takes, and
+    ''' GetJctOutputVars gives 0 for it.
+    ''' </summary>
+    Public Enum PumpSumOutputParamEnum
+        pumpsumPower = 0
+    End Enum
+
+    ''' <summary>
+    ''' The peak values a group sum goal reads for spray junctions (AS quantity sum, HL heat loss
+    ''' sum). The steady solver has no spray model, so no junction output gives them: 0 is a
+    ''' number no JctOutputParameters member takes, and GetJctOutputVars gives 0 for it.
+    ''' </summary>
+    Public Enum jctSolverOutputParamEnum
+        hexPeakValAS = 0
+        hexPeakValHL = 0
+    End Enum
+
+    ''' <summary>
     ''' Group sum goals: the quantity added over the pipes and junctions of a group.
     ''' </summary>
     Public Enum GroupSumGoalTypeEnum

@@ -24,6 +24,8 @@ Partial Friend Class PipeForm
     ' the exterior convection.
     Private Const InteriorConvectionIndex As Integer = 1
     Private Const InsulationIndex As Integer = 3
+    ' The insulation jacket has no row of its own among these resistances; 0 marks it absent.
+    Private Const JacketIndex As Integer = 0
     Private Const PipeMaxResistances As Integer = 5
 
     ' Columns of GRD_HeatTransfer: applied check, conductivity source, conductivity, thickness,
@@ -80,15 +82,6 @@ Partial Friend Class PipeForm
     Private Enum wavespeedSourceOptEnum
         wavespeedSourceUser = 0
         wavespeedSourceCalculated = 1
-    End Enum
-
-    ' The grid heat transfer models as ConfigureHeatTransferTab names them: the pipe segment
-    ' (conduction through solid layers) model and the one with a hollow outer layer and heat
-    ' flux.
-    Private Enum HeatTransferModelEnum
-        ModelPipeSegment = HTMHTCoeffHFix
-        ModelConductionSolid = HTMHTCoeffHFix
-        ModelConductionHollow = HTMHTcoeffHFixedHT
     End Enum
 
     ' Sizing and cost levels of OptimizeFlag (GlobalMod.optlevelEnum) for the option pairs of
@@ -386,3 +379,22 @@ Partial Friend Class PipeForm
         GRD_HeatTransfer.Row = 0 : GRD_HeatTransfer.Col = 0
     End Sub
 End Class
+
+' The two heat transfer models with the resistance grid (a pipe's HeatTransferModel, the
+' PipeForm constants HTMHTCoeffHFix = 2 and HTMHTcoeffHFixedHT = 5): convection with the
+' resistance layers, and the same with a heat flux. Each name below is how one user of the
+' model numbers calls one of them.
+Public Enum HeatTransferModelEnum
+    ' As PipeForm's ConfigureHeatTransferTab names them: the pipe segment (conduction through
+    ' solid layers) model and the one with a hollow outer layer and heat flux.
+    ModelPipeSegment = 2
+    ModelConductionSolid = 2
+    ModelConductionHollow = 5
+    ' The convective models, as the goal checks name them.
+    HeatTransferModel_PipeLevel = 2
+    HeatTransferModel_ConvectivePlusBuriedPipe = 5
+    ' The resistance models whose layer thickness is a design variable, as the optimization
+    ' names them.
+    constantOuterResist = 2
+    manualOverallR = 5
+End Enum

@@ -406,13 +406,14 @@ Partial Friend Class PipeForm
                 On Error Resume Next
             End If
 
-            ' Changing the type clears the insulation and jacket heat-transfer resistances.
+            ' Changing the type clears the insulation and jacket heat-transfer resistances (the
+            ' pipe has no jacket resistance here, JacketIndex 0, so only the insulation's).
             ' This is skipped while LoadFlag is set, so loaded values survive.
             If LoadFlag = False Then
                 With FormPipeObj
                     .ClearHTResistance(InsulationIndex)
 
-                    .ClearHTResistance(pipeEnum.Jacket)
+                    If JacketIndex > 0 Then .ClearHTResistance(JacketIndex)
 
                 End With
             End If

@@ -108,11 +108,17 @@ Partial Friend Class PumpForm
 
     End Sub
 
+    ' The complete and friction database transient models. No pump transient model of this
+    ' program is one (the model list holds 0 to 7), so these are values no pump takes.
+    Private Const TransientCompleteDatabaseModel As Integer = -2
+    Private Const TransientFrictionDatabaseModel As Integer = -3
+
     Private Sub BTN_EditTransGrid_FirstTransient_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTN_EditTransGrid_FirstTransient.Click
         ' The add-time item is offered only for the two database transient models, and never on
         ' the "Four Quadrant Data" tab. Under Option Compare Text, the tab caption is compared
-        ' case-insensitively.
-        If (Me.CMB_TransientModel.AFTListSelectedValue = SE_COMMON.transientEnum.transientCompleteDatabase Or Me.CMB_TransientModel.AFTListSelectedValue = SE_COMMON.transientEnum.transientFrictionDatabase) And _
+        ' case-insensitively. This program's pump transient models (LoadTransientModel, 0 to 7)
+        ' include no database model, so the item stays hidden here.
+        If (Me.CMB_TransientModel.AFTListSelectedValue = TransientCompleteDatabaseModel Or Me.CMB_TransientModel.AFTListSelectedValue = TransientFrictionDatabaseModel) And _
                         Me.TAB_TransientData_FirstTransient.Text <> "Four Quadrant Data" Then
             Me.mAddTime.Visible = True
             Me.mAddTime.Enabled = True
@@ -125,7 +131,7 @@ Partial Friend Class PumpForm
     End Sub
 
     Private Sub BTN_EditTransGrid_SecondTransient_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTN_EditTransGrid_SecondTransient.Click
-        If (Me.CMB_TransientModel.AFTListSelectedValue = SE_COMMON.transientEnum.transientCompleteDatabase Or Me.CMB_TransientModel.AFTListSelectedValue = SE_COMMON.transientEnum.transientFrictionDatabase) And _
+        If (Me.CMB_TransientModel.AFTListSelectedValue = TransientCompleteDatabaseModel Or Me.CMB_TransientModel.AFTListSelectedValue = TransientFrictionDatabaseModel) And _
                         Me.TAB_TransientData_SecondTransient.Text <> "Four Quadrant Data" Then
             Me.mAddTime.Visible = True
             Me.mAddTime.Enabled = True

@@ -16,6 +16,11 @@ Friend Class SelectSpecialForm
     Public RENVEVIAListBoxesInitialized As Boolean = False
     Public Cancelled As Boolean
     Private mvarAllowOnlyObjType As Integer
+    ''' <summary>
+    ''' The workspace layer the selection is kept to: with a layer ID (1 up), pipes and junctions
+    ''' not shown in that layer are left unchecked when OK is pressed. 0 keeps it to no layer.
+    ''' </summary>
+    Public LayerID As Integer
 
     ''' <summary>
     ''' Members take implicit values from 0 in declaration order. Combo items carry these values and
@@ -311,6 +316,21 @@ Friend Class SelectSpecialForm
     ''' overrides it so callers see OK.
     ''' </summary>
     Private Sub BTN_OK_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_OK.Click
+        Dim i As Integer
+
+        If LayerID > 0 Then
+            For i = 0 To LST_ShowPipes.AFTList.Count - 1
+                If LST_ShowPipes.GetItemChecked(i) Then
+                    If Not Workspace_Layers_Module.PipeExistsInLayer(LayerID, PipeObj(LST_ShowPipes.AFTList(i).Value).Number) Then LST_ShowPipes.SetItemChecked(i, False)
+                End If
+            Next i
+            For i = 0 To LST_ShowJcts.AFTList.Count - 1
+                If LST_ShowJcts.GetItemChecked(i) Then
+                    If Not Workspace_Layers_Module.JctExistsInLayer(LayerID, JctObj(LST_ShowJcts.AFTList(i).Value).Number) Then LST_ShowJcts.SetItemChecked(i, False)
+                End If
+            Next i
+        End If
+
         Me.DialogResult = Windows.Forms.DialogResult.OK
         Me.Close()
     End Sub

@@ -155,6 +155,14 @@ Partial Friend Class VenturiForm
     ByVal eventSender As System.Object, ByVal eventArgs As C1.Win.C1FlexGrid.KeyEditEventArgs) Handles GRD_LossMultiplier.KeyDownEdit
     End Sub
 
+    ' The venturi lining and weldment loss models. This form's loss model options are Cd (Tag 0),
+    ' K (1) and resistance curve (3), none of them such a model, so these are values GetOption
+    ' never returns for FRM_LossModel.
+    Private Enum LossModelReferenceType
+        gradeVenturiLining = -2
+        gradeVenturiWeldments = -3
+    End Enum
+
     Private Sub GRD_LossMultiplier_ValidateEdit(ByVal eventSender As System.Object, ByVal eventArgs As C1.Win.C1FlexGrid.ValidateEditEventArgs) Handles GRD_LossMultiplier.ValidateEdit
 
         Dim MyGrid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic = GRD_LossMultiplier

@@ -316,9 +316,18 @@ Public Class CFluid
 
     If EXE_Mode Then On Error Resume Next
 
-    BuildData = BuildCPFluidString()
+    Dim dataString As String = BuildCPFluidString()
+    ' A host program that keeps more of the fluid adds its fields to the record.
+    AddProgramFluidData(dataString)
+    BuildData = dataString
 
   End Function
+
+  Partial Private Sub AddProgramFluidData(ByRef dataString As String)
+  End Sub
+
+  Partial Private Sub ParseProgramFluidData(ByVal dataString As String)
+  End Sub
 
   Public Sub CopyMeFrom(
     ByVal OtherFluidObj As CFluid
@@ -370,6 +379,8 @@ Public Class CFluid
     ' Parse the Component FullView 
 
     ParseCPFluidString(dataString, iPos)
+    ' And reads back what AddProgramFluidData added.
+    ParseProgramFluidData(dataString)
 
   End Sub
 

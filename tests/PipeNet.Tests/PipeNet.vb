@@ -69,6 +69,8 @@ Friend Module PipeNet
         SystemData.ProjectFluid(1) = New CFluid
         SystemData.ProjectFluid(1).FluidName = "air"
         SystemData.NumberOfProjectFluids = 1
+        ' What the system properties and property windows' OK buttons leave: the checklist updated.
+        SetModelStatus(False, True, False)
         ModelSavedFlag = False
     End Sub
 
