@@ -33,6 +33,8 @@ Friend Class AFTDiagram
         mBackgroundImage.Printable = False
         BackgroundLayer.Add(mBackgroundImage)
         mTimerAnimate.Interval = 100
+        ' The program's own undo manager records the edits of the diagram.
+        Document.UndoManager = New RENVEVIAUndoManager
     End Sub
 
     Public Overrides Function CreateGrid() As Northwoods.Go.GoGrid

@@ -8,6 +8,9 @@ Partial Class GraphDataForm
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container
         Me.tt_GraphDat = New System.Windows.Forms.ToolTip(Me.components)
+        Me.AftTableLayout1 = New CodeBase.RENVEVIATableLayout
+        Me.AftTableLayout2 = New CodeBase.RENVEVIATableLayout
+        Me.AftTableLayout4 = New CodeBase.RENVEVIATableLayout
         Me.btn_PvSCurveGenerationHelp = New System.Windows.Forms.Button
         Me.btn_ForcesComponentsDefault = New System.Windows.Forms.Button
         Me.opt_DisplayPairs_ShowApplied = New System.Windows.Forms.RadioButton

@@ -9,6 +9,7 @@ Partial Class GraphFormattingForm
         Me.components = New System.ComponentModel.Container
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(GraphFormattingForm))
         Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
+        Me.AftTableLayout1 = New CodeBase.RENVEVIATableLayout
         Me.BTN_AppDefaults = New System.Windows.Forms.Button
         Me.BTN_SetAsDefault = New System.Windows.Forms.Button
         Me.BTN_Help = New System.Windows.Forms.Button

@@ -269,7 +269,11 @@ Partial Public Class MDI_Form
         InitializeMainForms()
         If Not FORMMDIControls.Visible Then FORMMDIControls.Show()
         DockScenarioTab(False)
-        SetActiveForm(FORMWorkspace)
+        ' The workspace comes to the front; its menus are built once the project exists (StartForm
+        ' sets the active form again after SetupNewProject).
+        DockLayer.TabbedView1.Controller.Activate(DockLayer.GetDocument(PrimaryWindowEnum.WORKSPACE_WINDOW))
+        DockLayer.ActiveMDIChild = FORMWorkspace
+        mvarPrimaryWindowActive = PrimaryWindowEnum.WORKSPACE_WINDOW
         UpdateStatusBarObjectInfo(True)
         Loaded = True
     End Sub
@@ -537,7 +541,9 @@ Partial Public Class MDI_Form
     ''' </summary>
     Public Sub UpdateMenuTextAndLanguage(Optional ByVal ResetAll As Boolean = False)
         Update_LastFileOnMenus()
-        ChangeMenus(CInt(PrimaryWindowActive))
+        ' Before the project's scenarios exist (InitializeProjectObjects sets the language first)
+        ' there are no menus to fit to a model yet.
+        If COMPDATA.ScenarioMgr IsNot Nothing Then ChangeMenus(CInt(PrimaryWindowActive))
     End Sub
 
     ''' <summary>

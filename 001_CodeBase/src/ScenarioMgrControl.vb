@@ -1014,13 +1014,13 @@ Friend Class ScenarioMgrControl
 			' path or a missing file gives ControlText. The check runs on every node paint.
 			If tempI > 0 Then
 				If COMPDATA.ScenarioMgr.Scenario(tempI).TransientOutputFileNameFullPath Is Nothing Then
-					e.Node.ForeColor = System.Drawing.SystemColors.ControlText
+					SetNodeForeColor(e.Node, System.Drawing.SystemColors.ControlText)
 				ElseIf COMPDATA.ScenarioMgr.Scenario(tempI).TransientOutputFileNameFullPath.ToString.Trim = "" Then
-					e.Node.ForeColor = System.Drawing.SystemColors.ControlText
+					SetNodeForeColor(e.Node, System.Drawing.SystemColors.ControlText)
 				ElseIf System.IO.File.Exists(COMPDATA.ScenarioMgr.Scenario(tempI).TransientOutputFileNameFullPath) Then
-					e.Node.ForeColor = tempColor
+					SetNodeForeColor(e.Node, tempColor)
 				Else
-					e.Node.ForeColor = System.Drawing.SystemColors.ControlText
+					SetNodeForeColor(e.Node, System.Drawing.SystemColors.ControlText)
 				End If
 			End If
 		Catch ex As Exception
@@ -1028,6 +1028,12 @@ Friend Class ScenarioMgrControl
 
 		' Runs even when the color logic throws, so the node is still drawn the default way.
 		e.DrawDefault = True
+	End Sub
+
+	' A node's colour is set only when it changes: setting it repaints the node, and the paint
+	' comes back here (Mono repaints on every set, which would never end).
+	Private Sub SetNodeForeColor(ByVal Node As TreeNode, ByVal NewColor As System.Drawing.Color)
+		If Node.ForeColor <> NewColor Then Node.ForeColor = NewColor
 	End Sub
 
 	Private Sub TVW_Scenarios_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TVW_Scenarios.KeyDown

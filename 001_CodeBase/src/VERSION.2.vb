@@ -217,6 +217,10 @@ Module VERSION
         'Application release date
         AppRD = Format(Today(), "yyyyMMdd")
 
+        ' The version number and the program folder the file paths are built from (BuildFilePath).
+        AppVer = "6"
+        AppDir = My.Application.Info.DirectoryPath
+
     End Sub
 
     Public Function ConfirmDemoForm() As Integer

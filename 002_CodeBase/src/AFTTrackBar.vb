@@ -55,7 +55,7 @@ Public Class AFTTrackBar
         Set(value As Integer)
             mMinimum = value
             If mMaximum < mMinimum Then mMaximum = mMinimum
-            If mValue < mMinimum Then SetValue(mMinimum, ScrollEventType.EndScroll)
+            If mValue < mMinimum Then SetValue(mMinimum, ScrollEventType.EndScroll, False)
             Invalidate()
         End Set
     End Property
@@ -67,7 +67,7 @@ Public Class AFTTrackBar
         Set(value As Integer)
             mMaximum = value
             If mMinimum > mMaximum Then mMinimum = mMaximum
-            If mValue > mMaximum Then SetValue(mMaximum, ScrollEventType.EndScroll)
+            If mValue > mMaximum Then SetValue(mMaximum, ScrollEventType.EndScroll, False)
             Invalidate()
         End Set
     End Property
@@ -80,7 +80,7 @@ Public Class AFTTrackBar
             Return mValue
         End Get
         Set(value As Integer)
-            SetValue(value, ScrollEventType.ThumbPosition)
+            SetValue(value, ScrollEventType.ThumbPosition, False)
         End Set
     End Property
 
@@ -268,9 +268,10 @@ Public Class AFTTrackBar
 
     ''' <summary>
     ''' Moves the value (kept within Minimum..Maximum); when it changes, raises Scroll with
-    ''' ScrollType and then ValueChanged.
+    ''' ScrollType (only for a move by the mouse or keys, as a track bar does) and then
+    ''' ValueChanged.
     ''' </summary>
-    Private Sub SetValue(ByVal NewValue As Integer, ByVal ScrollType As ScrollEventType)
+    Private Sub SetValue(ByVal NewValue As Integer, ByVal ScrollType As ScrollEventType, Optional ByVal UserMove As Boolean = True)
         Dim OldValue As Integer = mValue
 
         If NewValue < mMinimum Then NewValue = mMinimum
@@ -279,7 +280,7 @@ Public Class AFTTrackBar
 
         mValue = NewValue
         Invalidate()
-        RaiseEvent Scroll(Me, New ScrollEventArgs(ScrollType, OldValue, NewValue))
+        If UserMove Then RaiseEvent Scroll(Me, New ScrollEventArgs(ScrollType, OldValue, NewValue))
         RaiseEvent ValueChanged(Me, EventArgs.Empty)
     End Sub
 

@@ -3,8 +3,28 @@ Imports System.ComponentModel
 
 Namespace DevExpress.Utils
 
-    ''' <summary>Serialized image list from a designer resource; no .resx ships, so it carries no images.</summary>
+    ''' <summary>
+    ''' Serialized image list from a designer resource. The program's resources carry no artwork,
+    ''' only how many pictures the list holds (written as that number); each is blank.
+    ''' </summary>
+    <TypeConverter(GetType(ImageCollectionStreamerConverter))>
     Public Class ImageCollectionStreamer
+        Public ReadOnly Count As Integer
+        Public Sub New(count As Integer)
+            Me.Count = count
+        End Sub
+    End Class
+
+    ''' <summary>Reads an ImageCollectionStreamer from its resource text, the number of pictures.</summary>
+    Public Class ImageCollectionStreamerConverter
+        Inherits TypeConverter
+        Public Overrides Function CanConvertFrom(context As ITypeDescriptorContext, sourceType As Type) As Boolean
+            Return sourceType Is GetType(String) OrElse MyBase.CanConvertFrom(context, sourceType)
+        End Function
+        Public Overrides Function ConvertFrom(context As ITypeDescriptorContext, culture As Globalization.CultureInfo, value As Object) As Object
+            If TypeOf value Is String Then Return New ImageCollectionStreamer(Integer.Parse(CStr(value), Globalization.CultureInfo.InvariantCulture))
+            Return MyBase.ConvertFrom(context, culture, value)
+        End Function
     End Class
 
     Public Class ImageCollection
@@ -33,7 +53,22 @@ Namespace DevExpress.Utils
             End Get
         End Property
 
+        Private mStream As ImageCollectionStreamer
+
+        ''' <summary>Setting it fills the collection with the streamer's pictures.</summary>
         Public Property ImageStream As ImageCollectionStreamer
+            Get
+                Return mStream
+            End Get
+            Set(value As ImageCollectionStreamer)
+                mStream = value
+                If value Is Nothing Then Return
+                mList.Images.Clear()
+                For i = 1 To value.Count
+                    mList.Images.Add(New Bitmap(mList.ImageSize.Width, mList.ImageSize.Height))
+                Next
+            End Set
+        End Property
 
         Public Property ImageSize As Size
             Get

@@ -55,6 +55,8 @@ Public Class JobTests
     <Fact>
     Public Sub RunFillsTheOutputWindow()
         BuildTwoPressureModel()
+        ' Otherwise Run Model shows the checklist as a modal window.
+        Assert.True(FORMMDI.ModelReady)
         FORMMDI.MNU_AnalysisRun()
         Assert.Equal(PrimaryWindowEnum.OUTPUT_WINDOW, FORMMDI.PrimaryWindowActive)
         Assert.Equal(2, FORMOutput.GRD_PipeOutput.Rows)

@@ -25,7 +25,12 @@ Friend Module PipeNet
     Friend Sub CloseMainWindow()
         ModelSavedFlag = True
         Dialogs.DisposeAnswered()
-        If FORMMDI IsNot Nothing AndAlso Not FORMMDI.IsDisposed Then FORMMDI.Close()
+        ' Closing the main window is File, Exit, which ends the process; the tests only put the
+        ' window away.
+        If FORMMDI IsNot Nothing AndAlso Not FORMMDI.IsDisposed Then
+            FORMMDI.Hide()
+            FORMMDI.Dispose()
+        End If
         Dialogs.Reset()
     End Sub
 
