@@ -832,8 +832,10 @@ Friend Class CJctPressureKnown
     ''' Copies the user inputs to the solver values at the start of a run.
     ''' </summary>
     Public Sub SetupInitialSolverData(ByRef SolverType As analysisTypeEnum)
-        PressureSolver = Pressure
+        'the solver works in psia and deg. R, as the tank's surface pressure
+        PressureSolver = UNITS.ConvertPressure(Pressure, PressureUnits, "", -1)
         TemperatureSolver = Temperature
+        If UnitsExist(TemperatureUnits) Then TemperatureSolver = ConvertTemperature(Temperature, TemperatureUnits, "")
     End Sub
 
     Public Sub SetupTransientData(Optional ByRef ClearMessagesFlag As Boolean = True)

@@ -148,17 +148,19 @@ Partial Friend Class CScenario
         End If
 
         'Now stick the junction object data string into the array
+        ' The scenario array's slot; the caller's junction index (often its loop variable) is left
+        ' as it is.
+        Dim ScnIndex As Integer
         If ForceBuildingArray Then
             ' With ForceBuildingArray the search is skipped and the data is always appended.
-            ' JctIndex is ByRef, so the caller sees 0 or the found index.
-            JctIndex = 0
+            ScnIndex = 0
         Else
-            JctIndex = FindScenarioArrayIndex(1, TempJct.Number, 0)
+            ScnIndex = FindScenarioArrayIndex(1, TempJct.Number, 0)
         End If
 
-        If JctIndex > 0 Then
-            mvarScenarioJctTags(JctIndex) = TempJct.Number
-            mvarScenarioJctData(JctIndex) = ScnDataString
+        If ScnIndex > 0 Then
+            mvarScenarioJctTags(ScnIndex) = TempJct.Number
+            mvarScenarioJctData(ScnIndex) = ScnDataString
         Else
             ' An existing entry is overwritten even with an empty string, but an empty string
             ' never creates a new entry.

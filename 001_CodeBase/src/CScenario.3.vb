@@ -9,7 +9,7 @@ Partial Friend Class CScenario
 	Private ScenarioLastWorkspaceYValue As Single
 	Private ScenarioLastZoom As Single
 
-	Private ScenarioChecklist() As Integer
+	Private ScenarioChecklist(8) As Integer
 	Private mvarScenarioOutputFileName As String
 	Private ScenarioAnalysisType As Integer
 	Private ScenarioGscAccess As Integer

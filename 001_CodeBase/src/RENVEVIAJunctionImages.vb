@@ -6,7 +6,8 @@ Option Explicit On
 ''' GetJunctionIcon builds: the junction type number, the icon index in two digits and the
 ''' RotateFlipType number (type 3, index 5, Rotate90FlipNone give "3051"). Each icon is a 32x32
 ''' picture of the junction type's short name, filled with the junction colour and turned by the
-''' rotation; drawn icons are kept by key and colour.
+''' rotation; drawn icons are kept by key and colour, and each caller gets a copy of its own (clearing
+''' a junction disposes its picture).
 ''' </summary>
 Friend Class RENVEVIAJunctionImages
 
@@ -29,7 +30,7 @@ Friend Class RENVEVIAJunctionImages
     ''' </summary>
     Private Function GetIcon(ByVal ImageIdentifier As String, ByVal FillColor As Color, ByVal GetRealImage As Boolean, ByVal Transparent As Boolean) As Bitmap
         Dim CacheKey As String = ImageIdentifier & "|" & CStr(FillColor.ToArgb) & "|" & CStr(Transparent)
-        If Not GetRealImage AndAlso Cache.ContainsKey(CacheKey) Then Return Cache(CacheKey)
+        If Not GetRealImage AndAlso Cache.ContainsKey(CacheKey) Then Return New Bitmap(Cache(CacheKey))
 
         Dim JctType As Integer = 0
         Dim IconIdx As Integer = 0
@@ -72,8 +73,9 @@ Friend Class RENVEVIAJunctionImages
             End Using
         End Using
 
-        If Not GetRealImage Then Cache(CacheKey) = bmp
-        Return bmp
+        If GetRealImage Then Return bmp
+        Cache(CacheKey) = bmp
+        Return New Bitmap(bmp)
     End Function
 
     ''' <summary>Up to three letters of the junction type's name, e.g. "Branch" gives "BRA".</summary>

@@ -450,7 +450,7 @@ Module SolveMod
             If JctObj(j).NumberOfPipes <> 2 Then Continue For
             If NodeFixed(JctNodeIn(j)) Then Continue For
             K = JunctionLossK(j)
-            If K > 0 Or JctObj(j).SpecialConditionSolver <> 0 Then
+            If K > 0 Or JctObj(j).SpecialConditionSolver > 0 Then
                 InPipe = JctObj(j).PipeIndex(1)
                 OutPipe = JctObj(j).PipeIndex(2)
                 If PipeObj(OutPipe).DownstreamJctIndex = j And PipeObj(InPipe).UpstreamJctIndex = j Then
@@ -462,7 +462,7 @@ Module SolveMod
                 NodeJct(NumNodes) = j
                 NodeElev(NumNodes) = JctObj(j).JctElevation(2)
                 'the second node belongs to the outlet pipe
-                If JctObj(j).SpecialConditionSolver = 0 Then
+                If JctObj(j).SpecialConditionSolver <= 0 Then
                     NumElems += 1
                     ElemKind(NumElems) = 2
                     ElemObj(NumElems) = j
@@ -482,9 +482,9 @@ Module SolveMod
                     Msg = "Pipe " & ToSTR(.Number) & " is not connected at both ends."
                     Return False
                 End If
-                If .SpecialConditionSolver <> 0 Then Continue For
-                If JctObj(.UpstreamJctIndex).SpecialConditionSolver <> 0 And JctObj(.UpstreamJctIndex).NumberOfPipes <> 2 Then Continue For
-                If JctObj(.DownstreamJctIndex).SpecialConditionSolver <> 0 And JctObj(.DownstreamJctIndex).NumberOfPipes <> 2 Then Continue For
+                If .SpecialConditionSolver > 0 Then Continue For
+                If JctObj(.UpstreamJctIndex).SpecialConditionSolver > 0 And JctObj(.UpstreamJctIndex).NumberOfPipes <> 2 Then Continue For
+                If JctObj(.DownstreamJctIndex).SpecialConditionSolver > 0 And JctObj(.DownstreamJctIndex).NumberOfPipes <> 2 Then Continue For
                 NumElems += 1
                 e = NumElems
                 ElemKind(e) = 1

@@ -642,7 +642,7 @@ Partial Module UNITS
     '
     '   Description:
     '       This function takes the Unit Opened index or all of the families opened for area.
-    '           If there is atleast one unit opened it returns the family index otherwise
+    '           It returns the index of the first active family with no unit opened, otherwise
     '           it returns a -1
     '   ---------------------------------------------------------------------
 
@@ -675,7 +675,7 @@ Partial Module UNITS
                         End If
                     Next J
 
-                    If ExitFlag = -1 Then
+                    If ExitFlag = 0 Then
                         CheckForAtleastOne = i
                         Exit Function
                     End If
@@ -684,7 +684,7 @@ Partial Module UNITS
             End With
         Next i
 
-        ' Reached when no active family in range has an opened unit.
+        ' Reached when every active family in range has an opened unit.
         CheckForAtleastOne = -1
 
     End Function

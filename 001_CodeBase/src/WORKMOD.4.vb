@@ -496,11 +496,11 @@ Partial Module WORKMOD
         ProjectName = StripQuotes(ProjectName)
 
         Dim i As Integer
-        ' A drive-letter path (":\" at positions 2-3) or a UNC path (leading "\\") is taken as
-        ' full. Anything else is resolved through BuildFilePath.
+        ' A drive-letter path (":\" at positions 2-3), a UNC path (leading "\\") or, under Mono, a
+        ' path from the root ("/") is taken as full. Anything else is resolved through BuildFilePath.
         If Mid(ProjectName, 2, 2) = ":\" Then
             ProjectPathName = ProjectName
-        ElseIf Left(ProjectName, 2) = "\\" Then
+        ElseIf Left(ProjectName, 2) = "\\" Or Left(ProjectName, 1) = "/" Then
             ProjectPathName = ProjectName
         Else
             ProjectPathName = BuildFilePath(ProjectName, 2, 0)
@@ -508,9 +508,9 @@ Partial Module WORKMOD
 
         i = Len(ProjectPathName)
 
-        ' Walks back to the last backslash so ProjectName keeps only the file name, e.g.
-        ' C:\Work\Net1.dat gives Net1.dat. The path must contain a backslash for the walk to stop.
-        While Not (Mid(ProjectPathName, i, 1) = "\")
+        ' Walks back to the last backslash (or slash) so ProjectName keeps only the file name, e.g.
+        ' C:\Work\Net1.dat gives Net1.dat. The path must contain one for the walk to stop.
+        While Not (Mid(ProjectPathName, i, 1) = "\" Or Mid(ProjectPathName, i, 1) = "/")
             i = i - 1
         End While
         ProjectName = Right(ProjectPathName, Len(ProjectPathName) - i)

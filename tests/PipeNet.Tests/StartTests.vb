@@ -16,6 +16,8 @@ Public Class StartTests
     ''' [SEARCH PATHS] entry in Control.aft would place them.
     ''' </summary>
     Friend Shared Sub StartBehindLicenceCheck()
+        ' The program makes its scenario panel once, and the last test's main window took it along.
+        If FORMMDIControls.IsDisposed Then FORMMDIControls = New MDIControls
         Using Splash As New StartForm
             GeneralDebugFlag = gendebugEnum.gendebugNone
             EXE_Mode = True
