@@ -54,7 +54,7 @@ Namespace C1.Win.C1Command
             _links = New C1CommandLinks(Me)
             _border = New ToolBarBorder(Me)
             GripStyle = ToolStripGripStyle.Hidden
-            AddHandler _links.ListChanged, Sub(s, e) Rebuild()
+            AddHandler _links.ListChanged, Sub(s, e) LinksChanged()
         End Sub
 
         Public ReadOnly Property CommandLinks As C1CommandLinks
@@ -96,10 +96,26 @@ Namespace C1.Win.C1Command
             End Set
         End Property
 
+        ' Until the bar has a window, changes to its links are gathered and shown when it gets one.
+        Private _pending As Boolean
+
+        Private Sub LinksChanged()
+            If IsHandleCreated Then Rebuild() Else _pending = True
+        End Sub
+
+        Protected Overrides Sub OnHandleCreated(ByVal e As EventArgs)
+            If _pending Then
+                _pending = False
+                Rebuild()
+            End If
+            MyBase.OnHandleCreated(e)
+        End Sub
+
         Private Sub Rebuild()
-            LinkItems.Release(Items)
-            Items.Clear()
+            SuspendLayout()
+            LinkItems.Clear(Items)
             Items.AddRange(LinkItems.Build(_links, False))
+            ResumeLayout()
         End Sub
 
         Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
@@ -119,7 +135,7 @@ Namespace C1.Win.C1Command
 
         Public Sub New()
             _links = New C1CommandLinks(Me)
-            AddHandler _links.ListChanged, Sub(s, e) Rebuild()
+            AddHandler _links.ListChanged, Sub(s, e) LinksChanged()
         End Sub
 
         Public ReadOnly Property CommandLinks As C1CommandLinks
@@ -137,10 +153,26 @@ Namespace C1.Win.C1Command
             End Set
         End Property
 
+        ' Until the bar has a window, changes to its links are gathered and shown when it gets one.
+        Private _pending As Boolean
+
+        Private Sub LinksChanged()
+            If IsHandleCreated Then Rebuild() Else _pending = True
+        End Sub
+
+        Protected Overrides Sub OnHandleCreated(ByVal e As EventArgs)
+            If _pending Then
+                _pending = False
+                Rebuild()
+            End If
+            MyBase.OnHandleCreated(e)
+        End Sub
+
         Private Sub Rebuild()
-            LinkItems.Release(Items)
-            Items.Clear()
+            SuspendLayout()
+            LinkItems.Clear(Items)
             Items.AddRange(LinkItems.Build(_links, True))
+            ResumeLayout()
         End Sub
     End Class
 

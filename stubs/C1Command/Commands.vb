@@ -178,7 +178,10 @@ Namespace C1.Win.C1Command
         Friend Overrides Function CreateItem(ByVal link As C1CommandLink, ByVal inMenu As Boolean) As ToolStripItem
             If Control Is Nothing Then Return MyBase.CreateItem(link, inMenu)
             If Control.Parent IsNot Nothing Then Control.Parent.Controls.Remove(Control)
-            Return New ToolStripControlHost(Control)
+            Dim host As New ToolStripControlHost(Control)
+            ' Mono's finalizer would dispose the shown control on its own thread: only Dispose does.
+            GC.SuppressFinalize(host)
+            Return host
         End Function
     End Class
 
@@ -223,8 +226,7 @@ Namespace C1.Win.C1Command
 
         ' Fills a drop-down with one item for each link (and a separator before each delimited one).
         Friend Sub FillDropDown(ByVal items As ToolStripItemCollection)
-            LinkItems.Release(items)
-            items.Clear()
+            LinkItems.Clear(items)
             items.AddRange(LinkItems.Build(_links, True))
         End Sub
 
@@ -499,6 +501,19 @@ Namespace C1.Win.C1Command
             Next
             Return result.ToArray()
         End Function
+
+        ' Releases and removes the items, and disposes them here, on the window's thread, but for the
+        ' control hosts, whose controls are shown again (left to the finalizer, Mono disposes them on its own).
+        Friend Sub Clear(ByVal items As ToolStripItemCollection)
+            Dim old As ToolStripItem() = items.Cast(Of ToolStripItem)().ToArray()
+            Release(items)
+            items.Clear()
+            For Each it As ToolStripItem In old
+                Dim dd As ToolStripDropDownItem = TryCast(it, ToolStripDropDownItem)
+                If dd IsNot Nothing AndAlso dd.HasDropDownItems Then Clear(dd.DropDownItems)
+                If Not TypeOf it Is ToolStripControlHost Then it.Dispose()
+            Next
+        End Sub
 
         Friend Sub Release(ByVal items As ToolStripItemCollection)
             For Each it As ToolStripItem In items

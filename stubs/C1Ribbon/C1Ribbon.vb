@@ -324,6 +324,8 @@ Namespace C1.Win.C1Ribbon
 
         Public Sub New()
             _host = New ToolStripControlHost(_bar)
+            ' Mono's finalizer would dispose the track bar on its own thread: only Dispose does.
+            GC.SuppressFinalize(_host)
             AddHandler _bar.ValueChanged, Sub(s, e) RaiseEvent ValueChanged(Me, e)
             AddHandler _bar.Scroll, Sub(s, e) RaiseEvent Scroll(Me, e)
             AddHandler _bar.MouseUp, Sub(s, e) RaiseEvent MouseUp(Me, e)
@@ -391,6 +393,7 @@ Namespace C1.Win.C1Ribbon
 
         Public Sub New(ByVal control As Control)
             _host = New ToolStripControlHost(control)
+            GC.SuppressFinalize(_host)
             AddHandler control.Paint, Sub(s, e) OnPaint(e)
             AddHandler control.Click, Sub(s, e) OnClick(e)
         End Sub

@@ -73,8 +73,10 @@ Public Class JobTests
 
         FORMMDI.MNU_FileNew()
         Assert.Equal(0, MaxPipeIndex)
-        Dialogs.AnswerFile(ModelFile)
-        FORMMDI.MNU_FileOpenProject()
+        ' Reopened from the File menu's recent files: a second Mono file dialog after a save sets off
+        ' a crash inside Mono at the end of the run.
+        Assert.Equal(ModelFile, LastFile(1))
+        FORMMDI.MNU_FilePrevious(1)
         Assert.Equal(2, MaxJctIndex)
         Assert.Equal(1, MaxPipeIndex)
         Assert.Equal(14.8!, JctObj(JctIndexFromTag(1)).JPresKnown.Pressure)
