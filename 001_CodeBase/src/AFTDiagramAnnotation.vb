@@ -456,11 +456,11 @@ Friend Class AFTDiagramAnnotation
     End Function
 
     ''' <summary>
-    ''' Moving or resizing the node realigns the connector line, so Line must be set before bounds
-    ''' change.
+    ''' Moving or resizing the node realigns the connector line, once it has one: a note being
+    ''' drawn on the workspace gets its line from CAnnotation when the annotation window closes.
     ''' </summary>
     Protected Overrides Sub OnBoundsChanged(ByVal old As System.Drawing.RectangleF)
-        Me.Line.ALign()
+        If Me.Line IsNot Nothing Then Me.Line.ALign()
         MyBase.OnBoundsChanged(old)
     End Sub
 

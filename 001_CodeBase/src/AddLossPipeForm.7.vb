@@ -246,7 +246,7 @@ Partial Friend Class AddLossPipeForm
     End Sub
 
     Private Sub LST_Summary_DoubleClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles LST_Summary.DoubleClick
-        PIPEMod.SwitchAddLossTab(LST_Summary)
+        PIPEMod.SwitchAddLossTab(LST_Summary, Me)
     End Sub
 
     ''' <summary>

@@ -734,7 +734,7 @@ Partial Friend Class AddLossPipeForm
     ''' and abrupt expansions each have their own Idelchik entry, while conical ones share one
     ''' Crane entry. When no shape and type combination matches, no message is shown.
     ''' </summary>
-    Private Sub IMG_Component_AreaChanges_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub IMG_Component_AreaChanges_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles IMG_Component_AreaChanges.DoubleClick
 
         Dim msg As String
 
@@ -847,5 +847,241 @@ Partial Friend Class AddLossPipeForm
             If TopRow >= 0 And TopRow < .Rows Then .TopRow = TopRow
         End With
 
+    End Sub
+
+    Private Sub GRD_AddLoss_Bends_ValidateEdit(ByVal sender As System.Object, ByVal e As C1.Win.C1FlexGrid.ValidateEditEventArgs) Handles GRD_AddLoss_Bends.ValidateEdit
+
+        Dim msg As String
+
+        With GRD_AddLoss_Bends
+            If Len(.EditText) = 0 Then
+                .EditText = "0"
+
+            ElseIf IsNumeric(.EditText) = False Then
+                msg = "Only real numbers are allowed for the quantity."
+                msg &= " Please enter a new quantity."
+                MsgBox(msg, MsgBoxStyle.Exclamation, AFTAppName)
+                e.Cancel = True
+                Exit Sub
+
+            ElseIf CSingle(.EditText, False, False) < 0 And e.Col = 1 Then
+                msg = "The quantity cannot be negative."
+                msg &= " Please enter a new quantity."
+                MsgBox(msg, MsgBoxStyle.Exclamation, AFTAppName)
+                e.Cancel = True
+                Exit Sub
+
+            End If
+            e.Cancel = False
+        End With
+
+    End Sub
+
+    ''' <summary>
+    ''' The category grid on the tab of a control: GRD_AddLoss_ and the last part of the
+    ''' control's name (IMG_Component_Bends and OPT_GridShowAll_Bends give GRD_AddLoss_Bends).
+    ''' </summary>
+    Private Function CategoryGrid(ByVal Ctrl As System.Windows.Forms.Control) As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
+        Return CType(Me.Controls.Find("GRD_AddLoss_" & Mid(Ctrl.Name, InStrRev(Ctrl.Name, "_") + 1), True)(0), C1.Win.C1FlexGrid.Classic.C1FlexGridClassic)
+    End Function
+
+    ''' <summary>
+    ''' Shows the literature reference of the item selected in the tab's grid.
+    ''' </summary>
+    Private Sub IMG_Component_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _
+        IMG_Component_Bends.DoubleClick, _
+        IMG_Component_Valves.DoubleClick, _
+        IMG_Component_CheckValves.DoubleClick, _
+        IMG_Component_Orifices.DoubleClick, _
+        IMG_Component_EntranceExits.DoubleClick, _
+        IMG_Component_Others.DoubleClick, _
+        IMG_Component_Flanges.DoubleClick
+
+        Dim msg As String
+        Dim IDNumber As Integer
+
+        With CategoryGrid(CType(sender, System.Windows.Forms.Control))
+            If .Row < 1 Then Exit Sub
+            If Strings.Left(CStr(.get_RowData(.Row)), 1) <> "i" Then Exit Sub
+            IDNumber = CInteger(RightX(.get_RowData(.Row), 1), False)
+        End With
+        If IDNumber <= 0 Then Exit Sub
+
+        With COMPDATA.AddLossMgr.AddLossItem(IDNumber)
+            msg = LiteratureText(.Source, .Reference)
+        End With
+
+        If Len(msg) > 0 Then
+            MsgBox(msg, MsgBoxStyle.Information, AFTAppName)
+        End If
+
+    End Sub
+
+    ''' <summary>
+    ''' The grid view buttons of each tab (Tag 0 shows all, 1 only the items given a quantity, 2
+    ''' collapses all types), applied over the tab's source filter.
+    ''' </summary>
+    Private Sub OPT_GridView_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _
+        OPT_GridShowAll_Bends.CheckedChanged, _
+        OPT_GridShowAll_Valves.CheckedChanged, _
+        OPT_GridShowAll_CheckValves.CheckedChanged, _
+        OPT_GridShowAll_Orifices.CheckedChanged, _
+        OPT_GridShowAll_EntranceExits.CheckedChanged, _
+        OPT_GridShowAll_Others.CheckedChanged, _
+        OPT_GridShowAll_Flanges.CheckedChanged, _
+        OPT_GridCollapseToUsed_Bends.CheckedChanged, _
+        OPT_GridCollapseToUsed_Valves.CheckedChanged, _
+        OPT_GridCollapseToUsed_CheckValves.CheckedChanged, _
+        OPT_GridCollapseToUsed_Orifices.CheckedChanged, _
+        OPT_GridCollapseToUsed_EntranceExits.CheckedChanged, _
+        OPT_GridCollapseToUsed_Others.CheckedChanged, _
+        OPT_GridCollapseToUsed_Flanges.CheckedChanged, _
+        OPT_GridCollapseAll_Bends.CheckedChanged, _
+        OPT_GridCollapseAll_Valves.CheckedChanged, _
+        OPT_GridCollapseAll_CheckValves.CheckedChanged, _
+        OPT_GridCollapseAll_Orifices.CheckedChanged, _
+        OPT_GridCollapseAll_EntranceExits.CheckedChanged, _
+        OPT_GridCollapseAll_Others.CheckedChanged, _
+        OPT_GridCollapseAll_Flanges.CheckedChanged
+
+        Dim Opt As System.Windows.Forms.RadioButton = CType(sender, System.Windows.Forms.RadioButton)
+        Dim LocalGrid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
+        Dim r As Integer
+        Dim k As Integer
+        Dim ShowRow As Boolean
+
+        If EXE_Mode Then On Error Resume Next
+        If Not Opt.Checked Or LoadFlag Then Exit Sub
+
+        LocalGrid = CategoryGrid(Opt)
+        FilterGrid(LocalGrid)
+
+        With LocalGrid
+            Select Case CInt(Opt.Tag)
+                Case 0
+                    CommonControls.ExpandEntireGrid(LocalGrid)
+                Case 1
+                    CommonControls.ExpandEntireGrid(LocalGrid)
+                    ' Items with no quantity are hidden, then every type row with no item left.
+                    For r = 1 To .Rows - 1
+                        If Strings.Left(CStr(.get_RowData(r)), 1) = "i" And CInteger(.get_TextMatrix(r, 1), False) <= 0 Then .RowHidden(r) = True
+                    Next r
+                    For r = .Rows - 1 To 1 Step -1
+                        If Strings.Left(CStr(.get_RowData(r)), 1) <> "i" Then
+                            ShowRow = False
+                            For k = r + 1 To .Rows - 1
+                                If .RowOutlineLevel(k) <= .RowOutlineLevel(r) Then Exit For
+                                If Not .RowHidden(k) Then
+                                    ShowRow = True
+                                    Exit For
+                                End If
+                            Next k
+                            If Not ShowRow Then .RowHidden(r) = True
+                        End If
+                    Next r
+                Case 2
+                    CommonControls.CollapseEntireGrid(LocalGrid)
+            End Select
+        End With
+
+    End Sub
+
+    ''' <summary>
+    ''' A selected area change shows its quantity for editing; with none the quantity box is off.
+    ''' </summary>
+    Private Sub LST_PipeLosses_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LST_PipeLosses.SelectedIndexChanged
+        Dim EntryText As String
+
+        If LST_PipeLosses.SelectedIndex < 0 Then
+            BTN_DeleteLoss.Enabled = False
+            TXT_EditQuant.Enabled = False
+            LBL_EditQuant.Enabled = False
+            Exit Sub
+        End If
+
+        BTN_DeleteLoss.Enabled = True
+        TXT_EditQuant.Enabled = True
+        LBL_EditQuant.Enabled = True
+        EntryText = LST_PipeLosses.AFTList(LST_PipeLosses.SelectedIndex).Name
+        TXT_EditQuant.Text = Mid(EntryText, InStrRev(EntryText, vbTab) + 1)
+    End Sub
+
+    Private Sub CMB_AreaChangeAngle_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CMB_AreaChangeAngle.SelectedIndexChanged
+        CurrentAC_K()
+    End Sub
+
+    Private Sub CMB_AreaChangeAreaRatio_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CMB_AreaChangeAreaRatio.SelectedIndexChanged
+        CurrentAC_K()
+    End Sub
+
+    ''' <summary>
+    ''' Save Favorites: the Favorite column (3) of every category grid goes to the loss items and
+    ''' into the user's initialization file.
+    ''' </summary>
+    Private Sub BTN_SetAsDefault_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTN_SetAsDefault.Click
+        Dim Grid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
+        Dim r As Integer
+        Dim IDNumber As Integer
+
+        If EXE_Mode Then On Error Resume Next
+
+        For Each Grid In New C1.Win.C1FlexGrid.Classic.C1FlexGridClassic() {GRD_AddLoss_Bends, GRD_AddLoss_Valves, GRD_AddLoss_CheckValves, GRD_AddLoss_Orifices, GRD_AddLoss_EntranceExits, GRD_AddLoss_Others, GRD_AddLoss_Flanges}
+            For r = 1 To Grid.Rows - 1
+                If Strings.Left(CStr(Grid.get_RowData(r)), 1) = "i" Then
+                    IDNumber = CInteger(RightX(Grid.get_RowData(r), 1), False)
+                    If IDNumber > 0 Then COMPDATA.AddLossMgr.AddLossItem(IDNumber).IsFavorite = (Grid.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpChecked, r, 3) = C1.Win.C1FlexGrid.Classic.CellCheckedSettings.flexChecked)
+                End If
+            Next r
+        Next Grid
+
+        Write_INI_FittingAndLossesFavorites()
+    End Sub
+
+    ''' <summary>
+    ''' Load Favorites: the saved favorites are read again and checked in the Favorite column.
+    ''' </summary>
+    Private Sub BTN_UserDefault_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTN_UserDefault.Click
+        Dim Grid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic
+        Dim r As Integer
+        Dim IDNumber As Integer
+
+        If EXE_Mode Then On Error Resume Next
+
+        Read_INI_FittingAndLossesFavorites(1)
+
+        For Each Grid In New C1.Win.C1FlexGrid.Classic.C1FlexGridClassic() {GRD_AddLoss_Bends, GRD_AddLoss_Valves, GRD_AddLoss_CheckValves, GRD_AddLoss_Orifices, GRD_AddLoss_EntranceExits, GRD_AddLoss_Others, GRD_AddLoss_Flanges}
+            For r = 1 To Grid.Rows - 1
+                If Strings.Left(CStr(Grid.get_RowData(r)), 1) = "i" Then
+                    IDNumber = CInteger(RightX(Grid.get_RowData(r), 1), False)
+                    If IDNumber > 0 Then
+                        If COMPDATA.AddLossMgr.AddLossItem(IDNumber).IsFavorite Then
+                            Grid.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpChecked, r, 3) = C1.Win.C1FlexGrid.Classic.CellCheckedSettings.flexChecked
+                        Else
+                            Grid.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpChecked, r, 3) = C1.Win.C1FlexGrid.Classic.CellCheckedSettings.flexUnchecked
+                        End If
+                    End If
+                End If
+            Next r
+            FilterGrid(Grid)
+        Next Grid
+    End Sub
+
+    ''' <summary>
+    ''' SetupFormBeforeLoad chose the area change options while LoadFlag held their handlers back,
+    ''' so the area ratios and K of the chosen change are filled in here.
+    ''' </summary>
+    Private Sub AddLossPipeForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+        SetFonts(Me)
+        LoadACAreaRatio()
+        CurrentAC_K()
+    End Sub
+
+    ''' <summary>
+    ''' F1 opens help through the Help button's handler.
+    ''' </summary>
+    Private Sub AddLossPipeForm_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+        If e.KeyCode = System.Windows.Forms.Keys.F1 Then
+            BTN_Help_Click(BTN_Help, New System.EventArgs())
+        End If
     End Sub
 End Class

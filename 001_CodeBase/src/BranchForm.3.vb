@@ -479,6 +479,26 @@ Partial Class BranchForm
         Load_ProjectFluids(CMB_Fluid)
     End Sub
 
+    Private Sub BranchForm_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
+        Call SetFonts(Me)
+    End Sub
+
+    Private Sub BranchForm_DoubleClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.DoubleClick
+        BranchForm_KeyDown(Me, New System.Windows.Forms.KeyEventArgs(System.Windows.Forms.Keys.F2))
+    End Sub
+
+    Public Sub SetupFormBeforeLoad()
+        Cancelled = False
+        JumpToJctIndex = 0
+        JumpToPipeIndex = 0
+        Me.ForeColor = System.Drawing.SystemColors.WindowText
+        Call SetFormObj()
+        Call SetTabIconImages()
+        TAB_Specs.ImageList = TabIcons
+        Call ArrangeForm()
+        Call New_JctLoad()
+    End Sub
+
     'opens a new form with default data from the error check screen
     Private Sub New_JctLoad()
 

@@ -844,7 +844,7 @@ Friend Class CJctBranch
         SaveNumPipes = NumJctTypePipes
         NumJctTypePipes = OtherJct.JBranch.NumJctTypePipes
         DataString = OtherJct.JBranch.BuildJctTypeData(False)
-        IPos = 1
+        IPos = 2 ' past the leading comma the data starts with
         ParseJctTypeData(DataString, IPos, sepTypeEnum.SepTypeComma, False, JctTypeVerNum, ErrFlag)
         NumJctTypePipes = SaveNumPipes
     End Sub

@@ -665,7 +665,7 @@ Friend Class CJctElbow
         SaveNumPipes = NumJctTypePipes
         NumJctTypePipes = OtherJct.JElbow.NumJctTypePipes
         DataString = OtherJct.JElbow.BuildJctTypeData(False)
-        IPos = 1
+        IPos = 2 ' past the leading comma the data starts with
         ParseJctTypeData(DataString, IPos, sepTypeEnum.SepTypeComma, False, JctTypeVerNum, ErrFlag)
         NumJctTypePipes = SaveNumPipes
     End Sub

@@ -716,7 +716,7 @@ Friend Class CJctGenComp
         SaveNumPipes = NumJctTypePipes
         NumJctTypePipes = OtherJct.JGenComp.NumJctTypePipes
         DataString = OtherJct.JGenComp.BuildJctTypeData(False)
-        IPos = 1
+        IPos = 2 ' past the leading comma the data starts with
         ParseJctTypeData(DataString, IPos, sepTypeEnum.SepTypeComma, False, JctTypeVerNum, ErrFlag)
         NumJctTypePipes = SaveNumPipes
     End Sub

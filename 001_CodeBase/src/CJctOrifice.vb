@@ -749,7 +749,7 @@ Friend Class CJctOrifice
         SaveNumPipes = NumJctTypePipes
         NumJctTypePipes = OtherJct.JOrifice.NumJctTypePipes
         DataString = OtherJct.JOrifice.BuildJctTypeData(False)
-        IPos = 1
+        IPos = 2 ' past the leading comma the data starts with
         ParseJctTypeData(DataString, IPos, sepTypeEnum.SepTypeComma, False, JctTypeVerNum, ErrFlag)
         NumJctTypePipes = SaveNumPipes
     End Sub

@@ -797,7 +797,7 @@ Friend Class CJctPressureKnown
         SaveNumPipes = NumJctTypePipes
         NumJctTypePipes = OtherJct.JPresKnown.NumJctTypePipes
         DataString = OtherJct.JPresKnown.BuildJctTypeData(False)
-        IPos = 1
+        IPos = 2 ' past the leading comma the data starts with
         ParseJctTypeData(DataString, IPos, sepTypeEnum.SepTypeComma, False, JctTypeVerNum, ErrFlag)
         NumJctTypePipes = SaveNumPipes
     End Sub

@@ -706,7 +706,7 @@ Friend Class CJctScreen
         SaveNumPipes = NumJctTypePipes
         NumJctTypePipes = OtherJct.JScreen.NumJctTypePipes
         DataString = OtherJct.JScreen.BuildJctTypeData(False)
-        IPos = 1
+        IPos = 2 ' past the leading comma the data starts with
         ParseJctTypeData(DataString, IPos, sepTypeEnum.SepTypeComma, False, JctTypeVerNum, ErrFlag)
         NumJctTypePipes = SaveNumPipes
     End Sub

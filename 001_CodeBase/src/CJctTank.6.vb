@@ -3,6 +3,87 @@ Option Explicit On
 
 Partial Friend Class CJctTank
 
+    Public Sub New()
+        MyBase.New()
+        JctTypeName = JunctionTypeText(JunctionTypeEnum.TANK)
+        mvarMaxNumPipes = 25
+        mvarNumMDParameters = 0
+        JctTypeVerNum = 8
+        ReDim mvarTransientData(1)
+        ReDim mvarRepeatTransient(1)
+        ReDim mvarEventParameter(1)
+        ReDim mvarEventOperator(1)
+        ReDim mvarEventValue(1)
+        ReDim mvarEventValueUnits(1)
+        ReDim mvarEventFirstLocation(1)
+        ReDim mvarEventFirstObject(1)
+        ReDim mvarEventSecondLocation(1)
+        ReDim mvarEventSecondObject(1)
+        ReDim mvarEventFirstObjectIndex(1)
+        ReDim mvarEventSecondObjectIndex(1)
+        mvarTankVolumeData = New CRawDataSet
+    End Sub
+
+    ''' <summary>
+    ''' A new tank: no data, no units, the two transient data sets empty, and the connection data of
+    ''' every pipe it may take.
+    ''' </summary>
+    Public Sub InitializeJctType(ByRef JctName As String, ByRef MaxNumPipes As Integer, ByRef SpcCond As Integer)
+        Dim i As Integer
+
+        If EXE_Mode Then On Error Resume Next
+
+        JctName = JctTypeName
+        MaxNumPipes = mvarMaxNumPipes
+        SpcCond = 0
+        FluidName = "None"
+        SurfacePressure = 0
+        SurfacePressureUnits = "None"
+        Temperature = 0
+        TemperatureUnits = "None"
+        LiquidElevationUnits = "None"
+        TankElevationBottomUnits = "None"
+        ReDim mvarK_In(mvarMaxNumPipes)
+        ReDim mvarK_Out(mvarMaxNumPipes)
+        ReDim mvarLossType(mvarMaxNumPipes)
+        ReDim mvarR_D(mvarMaxNumPipes)
+        ReDim mvarPipeDepthElev(mvarMaxNumPipes)
+        ReDim mvarPipeDepthFt(mvarMaxNumPipes)
+        ReDim mvarPipeElevFt(mvarMaxNumPipes)
+        ReDim mvarResistanceIn(mvarMaxNumPipes)
+        ReDim mvarResistanceOut(mvarMaxNumPipes)
+        For i = 0 To 1
+            mvarTransientData(i) = New CRawDataSet
+            ClearAllTransientData(i)
+            mvarRepeatTransient(i) = 0
+            mvarEventParameter(i) = -1
+            mvarEventOperator(i) = -1
+            mvarEventValue(i) = 0
+            mvarEventValueUnits(i) = "None"
+            mvarEventFirstLocation(i) = -1
+            mvarEventFirstObject(i) = -1
+            mvarEventSecondLocation(i) = -1
+            mvarEventSecondObject(i) = -1
+        Next i
+        PctDependentValues = 0
+        AbsoluteTime = 0
+        mvarOptimizeFlag = 0
+        JctCostDBDesc = "NA"
+        JctHasPipeValues = True
+        JctHasRestrictedArea = False
+        JctHasConstraints = False
+        JctHasEvents = True
+        JctHasCostData = True
+        JctSupportsSpecialCondition = True
+        JctSupportsTransientData = True
+        JctSupportsTransientDataInOutfile = False
+        JctSupportsReferencePressure = True
+        JctDirectionalType = False
+        NumTransientOutput = 0
+        NumTransientDataTypes = 0
+        TransientSpecialCondition = 0
+    End Sub
+
     Public Sub ClearAllJctTypeMDParams()
         If (EXE_Mode) Then On Error Resume Next
 

@@ -445,7 +445,7 @@ Friend Class CJctThreeWayValve
         SaveNumPipes = NumJctTypePipes
         NumJctTypePipes = OtherJct.JThreeWayValve.NumJctTypePipes
         DataString = OtherJct.JThreeWayValve.BuildJctTypeData(False)
-        IPos = 1
+        IPos = 2 ' past the leading comma the data starts with
         ParseJctTypeData(DataString, IPos, sepTypeEnum.SepTypeComma, False, JctTypeVerNum, ErrFlag)
         NumJctTypePipes = SaveNumPipes
     End Sub

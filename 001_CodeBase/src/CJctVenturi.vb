@@ -690,7 +690,7 @@ Friend Class CJctVenturi
         SaveNumPipes = NumJctTypePipes
         NumJctTypePipes = OtherJct.JVenturi.NumJctTypePipes
         DataString = OtherJct.JVenturi.BuildJctTypeData(False)
-        IPos = 1
+        IPos = 2 ' past the leading comma the data starts with
         ParseJctTypeData(DataString, IPos, sepTypeEnum.SepTypeComma, False, JctTypeVerNum, ErrFlag)
         NumJctTypePipes = SaveNumPipes
     End Sub

@@ -448,6 +448,48 @@ Partial Friend Class CheckValveForm
 		If HighlightOn Then Call ToggleHighlightTwice()
 	End Sub
 	
+    Private Sub OPT_InitialPressure_Head_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OPT_InitialPressure_Head.CheckedChanged
+        LoadInitialPressureUnits(0, CMB_InitialPressureUnits, False)
+    End Sub
+
+    Private Sub OPT_InitialPressure_Pressure_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OPT_InitialPressure_Pressure.CheckedChanged
+        LoadInitialPressureUnits(1, CMB_InitialPressureUnits, False)
+    End Sub
+
+    Private Sub OPT_IncludeCost_DoNotInclude_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OPT_IncludeCost_DoNotInclude.CheckedChanged
+        LBL_CostDBDesc.Enabled = False
+        LST_CostsInfo.Enabled = False
+        BTN_SetJctCost.Enabled = False
+        CheckOptimizationOnTab(TAB_Sizing, GetOption(FRM_Sizing, -1) - 1, GetOption(FRM_Sizing, -1), 0)
+    End Sub
+
+    Private Sub OPT_IncludeCost_CostReportOnly_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OPT_IncludeCost_CostReportOnly.CheckedChanged
+        ' Cost controls are enabled only when the cost data type is monetary.
+        If CostSettings.CostDataType = optobjCategoryEnum.optobjCatMonetary Then
+            LBL_CostDBDesc.Enabled = True
+            LST_CostsInfo.Enabled = True
+            BTN_SetJctCost.Enabled = True
+        Else
+            LBL_CostDBDesc.Enabled = False
+            LST_CostsInfo.Enabled = False
+            BTN_SetJctCost.Enabled = False
+        End If
+        CheckOptimizationOnTab(TAB_Sizing, GetOption(FRM_Sizing, -1) - 1, GetOption(FRM_Sizing, -1), 0)
+    End Sub
+
+    Private Sub OPT_IncludeCost_All_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OPT_IncludeCost_All.CheckedChanged
+        If CostSettings.CostDataType = optobjCategoryEnum.optobjCatMonetary Then
+            LBL_CostDBDesc.Enabled = True
+            LST_CostsInfo.Enabled = True
+            BTN_SetJctCost.Enabled = True
+        Else
+            LBL_CostDBDesc.Enabled = False
+            LST_CostsInfo.Enabled = False
+            BTN_SetJctCost.Enabled = False
+        End If
+        CheckOptimizationOnTab(TAB_Sizing, GetOption(FRM_Sizing, -1) - 1, GetOption(FRM_Sizing, -1), 0)
+    End Sub
+
 	''' <summary>
 	''' The resistance curve loss model: the curve tabs and the Constants button are shown, the
 	''' loss box hidden, and the stored curve drawn. A user change (not a load) checks the

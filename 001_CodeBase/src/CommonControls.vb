@@ -756,4 +756,14 @@ Partial Module CommonControls
         End With
     End Sub
 
+    ''' <summary>
+    ''' The main program's callers pass a flag that they read as "refused": it is set True when the
+    ''' entry is refused (after the message) and left as it was otherwise. They pass a maximum of 0
+    ''' where they set none.
+    ''' </summary>
+    Friend Sub CheckParameterMagnitude(ByVal TXT_Parameter As Control, ByVal Description As String, ByVal MinValue As Double, ByVal MinValueType As Integer, ByVal MaxValue As Double, ByVal MaxValueType As Integer, ByRef ErrorFlag As Boolean, Optional ByVal NumberOnly As Boolean = False)
+        If MaxValue = 0 Then MaxValueType = magnitudeValueTypeEnum.magnitudeNoMaximum
+        If ParameterMagnitudeRefused(TXT_Parameter, Description, MinValue, MinValueType, MaxValue, MaxValueType, NumberOnly) Then ErrorFlag = True
+    End Sub
+
 End Module

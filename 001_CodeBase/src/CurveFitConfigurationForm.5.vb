@@ -498,4 +498,74 @@ Partial Friend Class CurveFitConfigurationForm
 		
 	End Sub
 	
+	Private Sub GRD_MeshData_ValidateEdit(ByVal eventSender As System.Object, ByVal eventArgs As C1.Win.C1FlexGrid.ValidateEditEventArgs) Handles GRD_MeshData.ValidateEdit
+		
+		' An empty percentage leaves the mesh size out of the distribution; other text must be a number.
+		With GRD_MeshData
+			If Len(.EditText) > 0 And Not IsNumeric(.EditText) Then
+				MsgBox("Only real numbers are allowed. Please enter a new value.", MsgBoxStyle.Exclamation, AFTAppName)
+				eventArgs.Cancel = True
+			End If
+		End With
+		
+	End Sub
+	
+	''' <summary>
+	''' A pressure of the fluid's density or enthalpy table is the title of its column in the data
+	''' grid (row 1 of the pressure grid titles the first density or enthalpy column).
+	''' </summary>
+	Private Sub GRD_PressDensity_AfterEdit(ByVal eventSender As System.Object, ByVal eventArgs As C1.Win.C1FlexGrid.RowColEventArgs) Handles GRD_PressDensity.AfterEdit
+		GRD_Data.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpText, 1, FirstDensityCol + eventArgs.Row - 1) = GetColDataTypeStringForCol(FirstDensityCol + eventArgs.Row - 1, False)
+	End Sub
+	
+	Private Sub GRD_PressEnthalpy_AfterEdit(ByVal eventSender As System.Object, ByVal eventArgs As C1.Win.C1FlexGrid.RowColEventArgs) Handles GRD_PressEnthalpy.AfterEdit
+		GRD_Data.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpText, 1, FirstEnthalpyCol + eventArgs.Row - 1) = GetColDataTypeStringForCol(FirstEnthalpyCol + eventArgs.Row - 1, False)
+	End Sub
+	
+	Private Sub LST_CurveFitType_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles LST_CurveFitType.SelectedIndexChanged
+		' UpdateEqn reads the selected fit type, so a cleared selection is passed over. As with the
+		' curve order, a new fit type moves the status only from NONE to Editing.
+		If LST_CurveFitType.SelectedIndex < 0 Then Exit Sub
+		If mvarPumpConfigDataStatus = ConfigStatus.statusNONE Then mvarPumpConfigDataStatus = ConfigStatus.statusEditing
+		UpdateEqn()
+	End Sub
+	
+	''' <summary>
+	''' F1 opens help through the Help button's handler.
+	''' </summary>
+	Private Sub CurveFitConfigurationForm_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+		If eventArgs.KeyCode = System.Windows.Forms.Keys.F1 Then
+			BTN_Help_Click(BTN_Help, New System.EventArgs())
+		End If
+	End Sub
+	
+	' The arrow pictures on the Edit Table buttons open the buttons' menus.
+	Private Sub PIC_EditDensityPressures_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles PIC_EditDensityPressures.Click
+		BTN_EditDensityPressures_Click(BTN_EditDensityPressures, eventArgs)
+	End Sub
+	
+	Private Sub PIC_EditEnthalpyPressures_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles PIC_EditEnthalpyPressures.Click
+		BTN_EditEnthalpyPressures_Click(BTN_EditEnthalpyPressures, eventArgs)
+	End Sub
+	
+	''' <summary>
+	''' Flashes the Create button that ButtonFlash started, GeneralPref.NumFlashes times.
+	''' </summary>
+	Private Sub TIM_ButtonFlash_Tick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles TIM_ButtonFlash.Tick
+		With BTN_Create
+			If .Visible And .Enabled And Not LoadFlag Then
+				If ButtonFlashCount < COMPDATA.GeneralPref.NumFlashes Then
+					If .BackColor = System.Drawing.SystemColors.Control Then
+						ButtonFlashCount = ButtonFlashCount + 1
+						.BackColor = FlashColor
+					Else
+						.BackColor = System.Drawing.SystemColors.Control
+					End If
+				Else
+					ButtonFlash(False)
+				End If
+			End If
+		End With
+	End Sub
+	
 End Class

@@ -25,7 +25,6 @@ Partial Friend Class DatabaseManagerForm
 		' type and no parent database.
 		Dim DBInfoString As String = "0," & EngDBDescription(Index) & "," & ToSTR(CDatabaseObject.dbcategoryEnum.dbcategoryEngineering) & "," & ToSTR(EngDBSourceType(Index)) & ",None"
 		SetNewConnectedDB(DBInfoString, EngDBFilename(Index))
-		LoadConnectedDB()
 		DataChangedFlag = True
 	End Sub
 #End Region

@@ -524,12 +524,12 @@ Partial Friend Class ElbowForm
 			End If
 		End If
 		
-		Call CheckParameterMagnitude(TXT_RestrictedArea, "CdA", 0#, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0#, magnitudeValueTypeEnum.magnitudeLessThan, LocalErrorFlag, False)
+		Call CheckParameterMagnitude(TXT_RestrictedArea, "CdA", 0#, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0#, magnitudeValueTypeEnum.magnitudeNoMaximum, LocalErrorFlag, False)
 		' The loss factor must be greater than 0, while CdA, design factor and base area may be 0.
-		Call CheckParameterMagnitude(TXT_Loss, "Loss Factor", 0#, magnitudeValueTypeEnum.magnitudeGreaterThan, 0#, magnitudeValueTypeEnum.magnitudeLessThan, LocalErrorFlag, False)
+		Call CheckParameterMagnitude(TXT_Loss, "Loss Factor", 0#, magnitudeValueTypeEnum.magnitudeGreaterThan, 0#, magnitudeValueTypeEnum.magnitudeNoMaximum, LocalErrorFlag, False)
 		Call CheckSpecWinTemperature(TXT_InitialTemperature, CMB_InitialTemperatureUnits, LocalErrorFlag)
 		Call CheckSpecWinPressure(TXT_InitialPressure, CMB_InitialPressureUnits, "Initial pressure", LocalErrorFlag, OPT_InitialPressure_Pressure.Checked)
-		Call CheckParameterMagnitude(TXT_DesignFactorJct, "Design Factor", 0#, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0#, magnitudeValueTypeEnum.magnitudeLessThan, LocalErrorFlag, False)
+		Call CheckParameterMagnitude(TXT_DesignFactorJct, "Design Factor", 0#, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0#, magnitudeValueTypeEnum.magnitudeNoMaximum, LocalErrorFlag, False)
 		
 		' The angle and R/D checks run through their Leave handlers, and only when those fields
 		' are enabled.
@@ -542,7 +542,7 @@ Partial Friend Class ElbowForm
 		End If
 		
 		If TXT_UserBaseArea.Enabled = True Then
-			Call CheckParameterMagnitude(TXT_UserBaseArea, "Base Area/Diameter", 0#, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0#, magnitudeValueTypeEnum.magnitudeLessThan, LocalErrorFlag, False)
+			Call CheckParameterMagnitude(TXT_UserBaseArea, "Base Area/Diameter", 0#, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0#, magnitudeValueTypeEnum.magnitudeNoMaximum, LocalErrorFlag, False)
 		End If
 		
 		If CloseFormFlag = False Then

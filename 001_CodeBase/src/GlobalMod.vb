@@ -497,10 +497,11 @@ Partial Module GlobalMod
         optLCd = 0
     End Enum
 
-    ' Whether a tolerance or a preference is taken relative to the value or as an absolute amount.
+    ' Whether a tolerance or a preference is taken relative to the value or as an absolute amount;
+    ' the solution control window reads 0 as absolute.
     Public Enum PrefRelAbsEnum
-        prefrelabsRelative = 0
-        prefrelabsAbsolute = 1
+        prefrelabsRelative = 1
+        prefrelabsAbsolute = 0
     End Enum
 
     ' Entries of ParameterData.PreferredUnits by unit family.

@@ -109,10 +109,14 @@ Partial Friend Class GraphDataForm
 
     ''' <summary>
     ''' Fills the lists the graph tabs choose from when the form opens: the pumps carrying flow and
-    ''' the control valves (pump versus system tab), and the junctions with their flows (system
-    ''' curve tab). The pump versus system tab is shown only when a pump carries flow.
+    ''' the control valves (pump versus system tab), the junctions with their flows (system curve
+    ''' tab), the pipes (profile and gradeline tabs) and the profile parameters. The pump versus
+    ''' system tab is shown only when a pump carries flow.
     ''' </summary>
     Private Sub InitializeGraphTypes()
+        LoadPipesIntoList(chklst_ProfilePipes, True, True, False)
+        LoadPipeProfileParametersIntoList()
+        LoadPipesIntoList(chklst_GradelinePipes, True, True, False)
         SetupPumpData()
         UpdatePumpListBox()
         SetupControlValveData()

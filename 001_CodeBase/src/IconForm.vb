@@ -256,12 +256,15 @@ Friend Class IconForm
 
     End Sub
 
-    Private Sub Button1_Click(sender As Object, e As EventArgs)
-
+    ' OK and Cancel: the callers keep the chosen icon only for OK.
+    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
+        Me.DialogResult = System.Windows.Forms.DialogResult.OK
+        Me.Close()
     End Sub
 
-    Private Sub Button2_Click(sender As Object, e As EventArgs)
-
+    Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
+        Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.Close()
     End Sub
 
     Private Sub Button3_Click(sender As Object, e As EventArgs)

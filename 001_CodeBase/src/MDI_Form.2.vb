@@ -396,6 +396,7 @@ Partial Public Class MDI_Form
 
     Public Sub MNU_ViewGSCManager()
         Dim TempForm As New GSCForm
+        TempForm.SetInitialInfo()
         TempForm.ShowDialog(Me)
     End Sub
 
@@ -556,6 +557,7 @@ Partial Public Class MDI_Form
 
     Public Sub MNU_AnalysisGSC()
         Dim TempForm As New GSCForm
+        TempForm.SetInitialInfo()
         TempForm.ShowDialog(Me)
     End Sub
 
@@ -881,7 +883,9 @@ Partial Public Class MDI_Form
 
     Public Sub MNU_OptionsCustomizeGraph()
         InitializeGraphForms()
-        FORMGraphFormatting.ShowDialog(Me)
+        ' The formatting window is docked in the graph list of the side panel, as the guide opens it.
+        FORMMDIControls.tabTop.SelectedTabPage = FORMMDIControls.tbGraphList
+        FORMMDIControls.MdiControlsGraph1.ShowFormatting(True)
     End Sub
 
     Public Sub MNU_OptionsHotspot()

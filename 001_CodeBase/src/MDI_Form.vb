@@ -245,8 +245,13 @@ Partial Public Class MDI_Form
     ''' </summary>
     Public Sub InitializeGraphForms()
         If FORMGraph Is Nothing OrElse FORMGraph.IsDisposed Then FORMGraph = FormGraphTabber.GetGraph()
-        If FORMGraphData Is Nothing OrElse FORMGraphData.IsDisposed Then FORMGraphData = New GraphDataForm
+        If FORMGraphData Is Nothing OrElse FORMGraphData.IsDisposed Then
+            FORMGraphData = New GraphDataForm
+            FORMGraphData.Init()
+        End If
         If FORMGraphFormatting Is Nothing OrElse FORMGraphFormatting.IsDisposed Then FORMGraphFormatting = New GraphFormattingForm
+        ' The graph window draws in its first tab.
+        If FORMGraph.docGraphTiler Is Nothing Then FormGraphTabber.AddNewGraph(Nothing, Nothing, True)
     End Sub
 
     ''' <summary>

@@ -699,6 +699,10 @@ Restart:
 
     End Sub
 
+    Private Sub OrificeForm_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
+        Call SetFonts(Me)
+    End Sub
+
     Public Sub SetupFormBeforeLoad()
 
         Cancelled = False
@@ -767,4 +771,192 @@ Restart:
 
         Return True
     End Function
+
+    Private Sub LST_DesignAlerts_ItemCheck(ByVal sender As Object, ByVal e As System.Windows.Forms.ItemCheckEventArgs) Handles LST_DesignAlerts.ItemCheck
+        If e.Index < 0 Then Exit Sub
+
+        Dim DAID As Integer
+        Dim DAIndex As Integer
+        Dim DAused As Boolean
+
+        ' The new check state sets the alert's usage on the junction.
+        DAID = CType(LST_DesignAlerts.Items(e.Index), AFTListItem).Value
+        DAused = CBool(e.NewValue)
+        DAIndex = DesignAlertMgr.GetDAIndexFromSetID(DAID)
+        If DAIndex > 0 Then
+            JctObj(CurrentJctIndex).UpdateDesignAlertUsage(DAIndex, DAused)
+        End If
+
+        Call CheckDesignAlertsOnTab()
+    End Sub
+
+    Private Sub LST_DesignAlerts_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles LST_DesignAlerts.SelectedIndexChanged
+        Call CheckDesignAlertsOnTab()
+    End Sub
+
+    Private Sub BTN_DAAll_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BTN_DAAll.Click
+        Call ListSelect(-1, LST_DesignAlerts, True)
+        Call CheckDesignAlertsOnTab()
+    End Sub
+
+    Private Sub BTN_DANone_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BTN_DANone.Click
+        Call ListSelect(0, LST_DesignAlerts, True)
+        Call CheckDesignAlertsOnTab()
+    End Sub
+
+    Private Sub BTN_DAInvert_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BTN_DAInvert.Click
+        Call ListSelect(1, LST_DesignAlerts, True)
+        Call CheckDesignAlertsOnTab()
+    End Sub
+
+    Private Sub BTN_DAManager_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BTN_DAManager.Click
+        Dim DASetupFrm As New DesignAlertMgrFrm
+        Dim i As Integer
+
+        DASetupFrm.HideObjectList = True
+        Call DASetupFrm.ShowDialog(Me)
+
+        'Update the design alerts that are checkboxes in this form.
+        Call DesignAlertMgr.FillDesignAlertCheckedList(LST_DesignAlerts, 1, False)
+
+        If CurrentJctIndex > 0 Then
+            For DAID As Integer = 1 To JctObj(CurrentJctIndex).NumDesignAlerts
+                i = Find_ListBox_ItemData_ListIndex(LST_DesignAlerts, JctObj(CurrentJctIndex).DesignAlertSetID(DAID))
+                If i >= 0 Then
+                    LST_DesignAlerts.SetItemChecked(i, True)
+                End If
+            Next DAID
+        End If
+
+        Call CheckDesignAlertsOnTab()
+    End Sub
+
+    Private Sub OPT_InitialPressure_Head_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OPT_InitialPressure_Head.CheckedChanged
+        LoadInitialPressureUnits(0, CMB_InitialPressureUnits, False)
+    End Sub
+
+    Private Sub OPT_InitialPressure_Pressure_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OPT_InitialPressure_Pressure.CheckedChanged
+        LoadInitialPressureUnits(1, CMB_InitialPressureUnits, False)
+    End Sub
+
+    Private Sub OPT_IncludeCost_DoNotInclude_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OPT_IncludeCost_DoNotInclude.CheckedChanged
+        LBL_CostDBDesc.Enabled = False
+        LST_CostsInfo.Enabled = False
+        BTN_SetJctCost.Enabled = False
+        CheckOptimizationOnTab(TAB_Sizing, GetOption(FRM_Sizing, -1) - 1, GetOption(FRM_Sizing, -1), 0)
+    End Sub
+
+    Private Sub OPT_IncludeCost_CostReportOnly_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OPT_IncludeCost_CostReportOnly.CheckedChanged
+        ' Cost controls are enabled only when the cost data type is monetary.
+        If CostSettings.CostDataType = optobjCategoryEnum.optobjCatMonetary Then
+            LBL_CostDBDesc.Enabled = True
+            LST_CostsInfo.Enabled = True
+            BTN_SetJctCost.Enabled = True
+        Else
+            LBL_CostDBDesc.Enabled = False
+            LST_CostsInfo.Enabled = False
+            BTN_SetJctCost.Enabled = False
+        End If
+        CheckOptimizationOnTab(TAB_Sizing, GetOption(FRM_Sizing, -1) - 1, GetOption(FRM_Sizing, -1), 0)
+    End Sub
+
+    Private Sub OPT_IncludeCost_All_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OPT_IncludeCost_All.CheckedChanged
+        If CostSettings.CostDataType = optobjCategoryEnum.optobjCatMonetary Then
+            LBL_CostDBDesc.Enabled = True
+            LST_CostsInfo.Enabled = True
+            BTN_SetJctCost.Enabled = True
+        Else
+            LBL_CostDBDesc.Enabled = False
+            LST_CostsInfo.Enabled = False
+            BTN_SetJctCost.Enabled = False
+        End If
+        CheckOptimizationOnTab(TAB_Sizing, GetOption(FRM_Sizing, -1) - 1, GetOption(FRM_Sizing, -1), 0)
+    End Sub
+
+    Private Sub LBL_ConnectedPipe_Upstream_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LBL_ConnectedPipe_Upstream.DoubleClick
+        ' "None" means no connected pipe; the label shows the pipe's number (tag).
+        If LBL_ConnectedPipe_Upstream.Text = "None" Then Exit Sub
+        JumpToPipeIndex = PipeIndexFromTag(CInteger(LBL_ConnectedPipe_Upstream.Text, False))
+        Call BTN_Jump_Click(BTN_Jump, New System.EventArgs())
+    End Sub
+
+    Private Sub LBL_ConnectedPipe_Downstream_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LBL_ConnectedPipe_Downstream.DoubleClick
+        ' "None" means no connected pipe; the label shows the pipe's number (tag).
+        If LBL_ConnectedPipe_Downstream.Text = "None" Then Exit Sub
+        JumpToPipeIndex = PipeIndexFromTag(CInteger(LBL_ConnectedPipe_Downstream.Text, False))
+        Call BTN_Jump_Click(BTN_Jump, New System.EventArgs())
+    End Sub
+
+    Private Sub LBL_ConnectedPipe_Upstream_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles LBL_ConnectedPipe_Upstream.MouseDown
+        If e.Button = System.Windows.Forms.MouseButtons.Right Then
+            Try
+                ' A label reading "None" fails the conversion and shows no tooltip.
+                globalToolTipShow(COMPDATA.objtypesEnum.objtypePipe, CInt(LBL_ConnectedPipe_Upstream.Text), LBL_ConnectedPipe_Upstream, PopUpConstants.popupSelectData, False)
+            Catch Excep As System.Exception
+            End Try
+        End If
+    End Sub
+
+    Private Sub LBL_ConnectedPipe_Upstream_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles LBL_ConnectedPipe_Upstream.MouseUp
+        If e.Button = System.Windows.Forms.MouseButtons.Right Then
+            globalToolTip.Hide()
+        End If
+    End Sub
+
+    Private Sub LBL_ConnectedPipe_Downstream_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles LBL_ConnectedPipe_Downstream.MouseDown
+        If e.Button = System.Windows.Forms.MouseButtons.Right Then
+            Try
+                ' A label reading "None" fails the conversion and shows no tooltip.
+                globalToolTipShow(COMPDATA.objtypesEnum.objtypePipe, CInt(LBL_ConnectedPipe_Downstream.Text), LBL_ConnectedPipe_Downstream, PopUpConstants.popupSelectData, False)
+            Catch Excep As System.Exception
+            End Try
+        End If
+    End Sub
+
+    Private Sub LBL_ConnectedPipe_Downstream_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles LBL_ConnectedPipe_Downstream.MouseUp
+        If e.Button = System.Windows.Forms.MouseButtons.Right Then
+            globalToolTip.Hide()
+        End If
+    End Sub
+
+    Private Sub LBL_UpstreamPipe_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles LBL_UpstreamPipe.MouseDown
+        If e.Button = System.Windows.Forms.MouseButtons.Right Then
+            Try
+                ' A label reading "None" fails the conversion and shows no tooltip.
+                globalToolTipShow(COMPDATA.objtypesEnum.objtypePipe, CInt(LBL_ConnectedPipe_Upstream.Text), LBL_ConnectedPipe_Upstream, PopUpConstants.popupSelectData, False)
+            Catch Excep As System.Exception
+            End Try
+        End If
+    End Sub
+
+    Private Sub LBL_UpstreamPipe_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles LBL_UpstreamPipe.MouseUp
+        If e.Button = System.Windows.Forms.MouseButtons.Right Then
+            globalToolTip.Hide()
+        End If
+    End Sub
+
+    Private Sub LBL_DownstreamPipe_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles LBL_DownstreamPipe.MouseDown
+        If e.Button = System.Windows.Forms.MouseButtons.Right Then
+            Try
+                ' A label reading "None" fails the conversion and shows no tooltip.
+                globalToolTipShow(COMPDATA.objtypesEnum.objtypePipe, CInt(LBL_ConnectedPipe_Downstream.Text), LBL_ConnectedPipe_Downstream, PopUpConstants.popupSelectData, False)
+            Catch Excep As System.Exception
+            End Try
+        End If
+    End Sub
+
+    Private Sub LBL_DownstreamPipe_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles LBL_DownstreamPipe.MouseUp
+        If e.Button = System.Windows.Forms.MouseButtons.Right Then
+            globalToolTip.Hide()
+        End If
+    End Sub
+
+    Private Sub TXT_R_D_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles TXT_R_D.Leave
+        UpdateLossValue()
+    End Sub
+
+    Private Sub TXT_UserBaseArea_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles TXT_UserBaseArea.Leave
+        UpdateLossValue()
+    End Sub
+
 End Class

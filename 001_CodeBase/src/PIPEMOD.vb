@@ -1667,7 +1667,7 @@ Module PIPEMod
 		End If
 
 	End Sub
-	Public Sub SwitchAddLossTab(ByRef SourceList As AFTListBox)
+	Public Sub SwitchAddLossTab(ByRef SourceList As AFTListBox, ByVal LossForm As AddLossPipeForm)
 		Dim Index As Integer
 		Dim Category As Integer
 
@@ -1711,7 +1711,7 @@ Module PIPEMod
 			Case CAddLoss.addlossCatEnum.addlossCatFlange
 				NewTabIndex = 8
 		End Select
-		AddLossPipeForm.TAB_Losses.TabIndex = NewTabIndex
+		LossForm.TAB_Losses.SelectedIndex = NewTabIndex
 	End Sub
 	Public Sub SetAllPipesWaveSpeed(ByRef AnalysisType As analysisTypeEnum)
 		'This function makes sure that the pipe has a wavespeed units set

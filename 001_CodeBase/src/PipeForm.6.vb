@@ -813,7 +813,7 @@ Partial Friend Class PipeForm
 
             .SetInitialInfo()
 
-            Call SwitchAddLossTab(Me.LST_Summary)
+            Call SwitchAddLossTab(Me.LST_Summary, AddLossForm)
             .ShowDialog(Me)
 
             ' On cancel, neither the total losses nor TempLossDataString change.

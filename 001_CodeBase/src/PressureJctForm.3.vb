@@ -329,6 +329,28 @@ Partial Friend Class PressureJctForm
 		Load_ProjectFluids(CMB_Fluid)
 	End Sub
 	
+	Public Sub SetupFormBeforeLoad()
+		Cancelled = False
+		JumpToJctIndex = 0
+		JumpToPipeIndex = 0
+		Me.ForeColor = System.Drawing.SystemColors.WindowText
+		Call SetFormObj()
+		Call SetTabIconImages()
+		TAB_Specs.ImageList = TabIcons
+		Call ArrangeForm()
+		Call New_JctLoad()
+	End Sub
+
+	Private Sub SetFormObj()
+		FormJctObj = New CJctCommon
+		FormJctObj.ThisIsATempObj = True
+		FormJctObj.InitializeJctType(JunctionTypeEnum.PRESSURE_KNOWN)
+	End Sub
+
+	Private Sub PressureJctForm_DoubleClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.DoubleClick
+		PressureJctForm_KeyDown(Me, New System.Windows.Forms.KeyEventArgs(System.Windows.Forms.Keys.F2))
+	End Sub
+
 	Private Sub New_JctLoad()
 		If EXE_Mode Then On Error Resume Next
 		Dim Index As Integer

@@ -725,4 +725,202 @@ Partial Friend Class PressureJctForm
 
     End Sub
 
+    Private Sub BTN_SetJctCost_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_SetJctCost.Click
+        Dim MgrFrm As CostApplyMgrForm
+        Dim Result As System.Windows.Forms.DialogResult
+        ' JctObj(0) is the cost window's working slot; the form data goes back only on OK.
+        If CurrentJctIndex > 0 Then
+            JctObj(0) = Nothing
+            JctObj(0) = New CJctCommon
+            JctObj(0).InitializeJctType(FormJctObj.JctType)
+            JctObj(0).CopyMeFrom(FormJctObj, 9)
+        End If
+        MgrFrm = New CostApplyMgrForm
+        MgrFrm.SetupForm(objtypesEnum.objtypeJct, 0)
+        Result = MgrFrm.ShowDialog(Me)
+        If Result = Windows.Forms.DialogResult.OK Then
+            FormJctObj.CopyMeFrom(JctObj(0), 9)
+            Call FillJctCostInfo(LST_CostsInfo, FormJctObj)
+        End If
+    End Sub
+
+    Private Sub BTN_ChangeIcon_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_ChangeIcon.Click
+        ChangeJctIcon(IMG_Icon, FormJctObj)
+    End Sub
+
+    Private Sub BTN_ClearText_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_ClearText.Click
+        TXT_Notes.Text = ""
+        CheckNotesOnTab(TAB_Notes, TXT_Notes.Text)
+    End Sub
+
+    Private Sub TXT_Notes_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles TXT_Notes.Leave
+        CheckNotesOnTab(TAB_Notes, TXT_Notes.Text)
+    End Sub
+
+    Private Sub CHK_DefaultIconSize_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CHK_DefaultIconSize.CheckStateChanged
+        ' The icon size label and combo are enabled only while the default size box is unchecked.
+        LBL_IconSize.Enabled = Not CBoolean(ToSTR(CHK_DefaultIconSize.CheckState))
+        CMB_IconSize.Enabled = LBL_IconSize.Enabled
+        If CHK_DefaultIconSize.CheckState = System.Windows.Forms.CheckState.Unchecked Then
+            Try
+                CMB_IconSize.SelectedIndex = GetWSJctIconSizeIndex(WorkspacePref.JunctionIconSize)
+            Catch ex As Exception
+            End Try
+        End If
+    End Sub
+
+    Private Sub CMB_PressureUnits_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CMB_PressureUnits.Leave
+        ' The transient grid header shows the pressure units.
+        If Not CMB_PressureUnits.SelectedIndex < 0 Then
+            Call LoadTransientGridHeaders()
+        End If
+    End Sub
+
+    Private Sub CMB_SameAs_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CMB_SameAs.SelectedIndexChanged
+        Dim NewJctIndex, NewJctNum As Integer
+        Dim JctName As String
+        If EXE_Mode Then On Error Resume Next
+
+        If LoadFlag Then Exit Sub
+
+        JctName = CMB_SameAs.Text
+        If Len(JctName) = 0 Then Exit Sub
+
+        ' The parent entry is only honoured at index 0 and is copied with junction number 0.
+        If JctName = "Parent Junction Data" And CMB_SameAs.SelectedIndex = 0 Then
+            NewJctIndex = CMB_SameAs.AFTListSelectedValue()
+            CopyOtherJct(NewJctIndex, 0, True)
+        Else
+            NewJctIndex = CMB_SameAs.AFTListSelectedValue()
+            NewJctNum = JctObj(NewJctIndex).Number
+            If NewJctIndex = CurrentJctIndex Then Exit Sub
+            CopyOtherJct(NewJctIndex, NewJctNum, False)
+        End If
+
+        CMB_SameAs.SelectedIndex = -1
+
+        If HighlightOn = -1 Then ToggleHighlightTwice()
+    End Sub
+
+    Private Sub CopyOtherJct(ByRef OtherJctIndex As Integer, ByRef OtherJctTag As Integer, ByRef CopyParentData As Boolean)
+        Dim SameAsForm As PipeSameAsForm
+
+        If EXE_Mode Then On Error Resume Next
+
+        If OtherJctIndex = 0 Then Exit Sub
+        If CopyParentData = True And CurrentJctIndex = 0 Then Exit Sub
+
+        If CurrentJctIndex > 0 Or JctObj(0) Is Nothing Then
+            JctObj(0) = Nothing
+            JctObj(0) = New CJctCommon
+            JctObj(0).InitializeJctType(FormJctObj.JctType)
+        End If
+
+        ' The entries made so far are kept by copying them into the buffer first.
+        Call Transfer_PressureJct_Data()
+        JctObj(0).CopyMeFrom(FormJctObj, 5)
+
+        SameAsForm = New PipeSameAsForm
+        With SameAsForm
+            .OtherObjTag = OtherJctTag
+            .OtherObjIndex = OtherJctIndex
+            If CopyParentData = True Then
+                .OtherJctType = FormJctObj.JctType
+                .ShowJctSameAsParent(Me)
+            Else
+                .ShowJctSameAs(Me)
+            End If
+            If .Cancelled = True Then
+                If CurrentJctIndex > 0 Then JctObj(0) = Nothing
+                Exit Sub
+            End If
+        End With
+
+        FormJctObj.CopyMeFrom(JctObj(0), 5)
+        LoadFlag = True
+        Call Load_PressureJctData()
+        LoadFlag = False
+        If CurrentJctIndex > 0 Then JctObj(0) = Nothing
+        If HighlightOn = True Then Call ToggleHighlightTwice()
+    End Sub
+
+    Private Sub GRD_PipeData_AfterEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles GRD_PipeData.AfterEdit
+        RowOnFocus = 0
+        ColOnFocus = 0
+    End Sub
+
+    Private Sub GRD_PipeData_BeforeEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles GRD_PipeData.BeforeEdit
+        ' Columns 0 and 1 are read-only.
+        If e.Col < 2 Then
+            ColOnFocus = 0
+            RowOnFocus = 0
+            e.Cancel = True
+        End If
+    End Sub
+
+    Private Sub GRD_PipeData_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles GRD_PipeData.DoubleClick
+        Dim PipeIndex As Integer
+        If CurrentJctIndex = 0 Then Exit Sub
+        If GridLeftShow <= GRD_PipeData.ColWidth(0) Then
+            With GRD_PipeData
+                PipeIndex = .RowData(.Row)
+            End With
+            ' RowData holds the pipe tag; 0 marks a row without a pipe.
+            If PipeIndex <> 0 Then
+                JumpToPipeIndex = PipeIndexFromTag(PipeIndex)
+                BTN_Jump_Click(BTN_Jump, New System.EventArgs())
+            End If
+        End If
+    End Sub
+
+    Private Sub GRD_PipeData_KeyDownEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.KeyEditEventArgs) Handles GRD_PipeData.KeyDownEdit
+
+    End Sub
+
+    Private Sub GRD_PipeData_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles GRD_PipeData.MouseDown
+        With e
+            If .Button = Windows.Forms.MouseButtons.Right Then
+                Try
+                    ' Pipe tooltips appear for a right-click in the first column below the header.
+                    If .X < GRD_PipeData.ColWidth(0) And .Y > GRD_PipeData.RowHeight(0) And CurrentJctIndex > 0 Then
+                        Call globalToolTipShow(objtypesEnum.objtypePipe, GridPipeNumber(GRD_PipeData, .Y), GRD_PipeData, PopUpConstants.popupSelectData, False)
+                    End If
+                Catch ex As Exception
+                End Try
+            End If
+        End With
+    End Sub
+
+    Private Sub GRD_PipeData_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles GRD_PipeData.MouseUp
+        If EXE_Mode Then On Error Resume Next
+        If e.Button = Windows.Forms.MouseButtons.Right Then
+            globalToolTip.Hide()
+        End If
+    End Sub
+
+    Private Sub GRD_PipeData_ValidateEdit(ByVal sender As System.Object, ByVal e As C1.Win.C1FlexGrid.ValidateEditEventArgs) Handles GRD_PipeData.ValidateEdit
+        Dim MsgStr As String
+        With GRD_PipeData
+            ' A blank loss factor is stored as "0".
+            If Len(.EditText) = 0 Then
+                .EditText = "0"
+            Else
+                If Not IsNumeric(.EditText) Then
+                    MsgStr = "Only real numbers are allowed for loss factors."
+                    MsgStr = MsgStr & " Please enter a new loss factor."
+                    MsgBox(MsgStr, MsgBoxStyle.Exclamation, AFTAppName)
+                    e.Cancel = True
+                    Exit Sub
+                ElseIf (CSingle(.EditText) < 0! And (e.Col = 2 Or e.Col = 3)) Then
+                    MsgStr = "Loss factors cannot be negative."
+                    MsgStr = MsgStr & " Please enter a new loss factor."
+                    MsgBox(MsgStr, MsgBoxStyle.Exclamation, AFTAppName)
+                    e.Cancel = True
+                    Exit Sub
+                End If
+            End If
+            e.Cancel = False
+        End With
+    End Sub
+
 End Class

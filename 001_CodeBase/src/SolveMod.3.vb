@@ -62,6 +62,17 @@ Partial Module SolveMod
         Call SortOutputByTag()
         Call FillOutputTable(FORMOutput.GRD_PipeOutput, True)
         Call FillOutputTable(FORMOutput.GRD_JunctionLoss, False)
+        ' ClearFormOutputCtrls hid the panels and took out the tab pages; the tables are shown again.
+        With FORMOutput
+            .ShowLabelDirections(False)
+            .P1.Visible = True : .P2.Visible = True : .P3.Visible = True
+            If Not .TAB_PipeOutput.TabPages.Contains(.TAB_Pipes) Then .TAB_PipeOutput.TabPages.Add(.TAB_Pipes)
+            If Not .TAB_JunctionOutput.TabPages.Contains(.TAB_All_Junctions) Then .TAB_JunctionOutput.TabPages.Add(.TAB_All_Junctions)
+            .TAB_PipeOutput.Visible = True : .TAB_JunctionOutput.Visible = True
+            .GRD_JunctionLoss.Parent = .TAB_All_Junctions : .GRD_JunctionLoss.Dock = DockStyle.Fill : .GRD_JunctionLoss.Visible = True
+        End With
+        INPUTMOD.SetGeneralToTab(3)
+        INPUTMOD.SetPipeGridToTab(3)
     End Sub
 
     Private Sub FillOutputTable(ByVal Grid As RENVEVIAGrid, ByVal IsPipe As Boolean)
@@ -351,10 +362,19 @@ Partial Module SolveMod
 
     ''' <summary>
     ''' Brings the solver's view of the connections up to date after pipes or junctions were added
-    ''' back (undo) or a scenario was loaded: the result arrays no longer match the objects, so they
+    ''' back (undo) or a scenario was loaded: each junction's pipe indexes are set from its pipe
+    ''' numbers (ObjIndex 0: every junction), the result arrays no longer match the objects, so they
     ''' are dropped, and the legs are found again at the next run.
     ''' </summary>
     Public Sub SetSolverObjConnectionIndexes(ByVal ObjType As Integer, ByVal ObjIndex As Integer)
+        If ObjType <> objtypesEnum.objtypePipe Then
+            For j As Integer = If(ObjIndex > 0, ObjIndex, 1) To If(ObjIndex > 0, ObjIndex, MaxJctIndex)
+                If JctObj(j) Is Nothing Then Continue For
+                For k As Integer = 1 To JctObj(j).NumberOfPipes
+                    JctObj(j).PipeIndex(k) = PipeIndexFromTag(Math.Abs(JctObj(j).PipeNumber(k)))
+                Next k
+            Next j
+        End If
         Call ClearSolverLegObjs()
         If (ObjType = objtypesEnum.objtypePipe And ObjIndex > PipeResults.GetUpperBound(0)) Or
            (ObjType = objtypesEnum.objtypeJct And ObjIndex > JctResults.GetUpperBound(0)) Or

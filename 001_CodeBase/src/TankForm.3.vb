@@ -396,27 +396,27 @@ Partial Friend Class TankForm
     ''' Cancelled is set before closing so the caller can tell a cancel apart from a close after a
     ''' jump.
     ''' </summary>
-    Private Sub BTN_Cancel_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub BTN_Cancel_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Cancel.Click
         Cancelled = True
         Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.Close()
 
     End Sub
-    Private Sub BTN_ClearText_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub BTN_ClearText_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_ClearText.Click
         TXT_Notes.Text = ""
         CheckNotesOnTab(TAB_Notes, TXT_Notes.Text)
     End Sub
-    Private Sub TXT_Notes_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub TXT_Notes_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles TXT_Notes.Leave
         CheckNotesOnTab(TAB_Notes, TXT_Notes.Text)
     End Sub
-    Private Sub BTN_Help_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub BTN_Help_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Help.Click
         Call Dialog.Get_Help(614)
     End Sub
     ''' <summary>
     ''' The current junction is saved before jumping. If saving fails, the pending jump targets are
     ''' cleared and the form stays open.
     ''' </summary>
-    Private Sub BTN_Jump_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub BTN_Jump_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Jump.Click
         Dim JumpForm As FindFrm
         Dim FoundIndex As Integer
         JumpForm = New FindFrm
@@ -705,7 +705,7 @@ Partial Friend Class TankForm
         Call CheckSpecWinTemperature(TXT_TankTemperature, CMB_TankTemperatureUnits, IsOK)
 
         Call CheckParameterMagnitude(TXT_DesignFactorJct, "Design Factor", 0.0#, _
-                            magnitudeValueTypeEnum.maxInclusive, 0.0#, magnitudeValueTypeEnum.maxExclusive, IsOK, False)
+                            magnitudeValueTypeEnum.maxInclusive, 0.0#, magnitudeValueTypeEnum.magnitudeNoMaximum, IsOK, False)
 
         ' This only warns: the form still closes, and the transient grid is saved according to the
         ' message rather than kept.

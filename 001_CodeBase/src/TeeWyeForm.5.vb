@@ -125,4 +125,125 @@ Partial Friend Class TeeWyeForm
 
         CheckDesignAlertsOnTab()
 	End Sub
+	Public Sub SetupFormBeforeLoad()
+		Call SetTabIconImages()
+		TAB_Specs.ImageList = TabIcons
+
+		Cancelled = False
+		JumpToJctIndex = 0
+		JumpToPipeIndex = 0
+
+		Me.ForeColor = System.Drawing.SystemColors.WindowText
+
+		Call SetFormObj()
+		Call ArrangeForm()
+		Call New_JctLoad()
+	End Sub
+
+	Private Sub TeeWyeForm_DoubleClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.DoubleClick
+		Call TeeWyeForm_KeyDown(Me, New System.Windows.Forms.KeyEventArgs(System.Windows.Forms.Keys.F2))
+	End Sub
+
+	Private Sub CHK_DefaultIconSize_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CHK_DefaultIconSize.CheckStateChanged
+		LBL_IconSize.Enabled = Not CBoolean(ToSTR(CInt(CHK_DefaultIconSize.CheckState)))
+		CMB_IconSize.Enabled = LBL_IconSize.Enabled
+
+		If CHK_DefaultIconSize.CheckState = System.Windows.Forms.CheckState.Unchecked Then
+			Try
+				CMB_IconSize.SelectedIndex = GetWSJctIconSizeIndex(WorkspacePref.JunctionIconSize)
+			Catch ex As Exception
+			End Try
+		End If
+	End Sub
+
+	' A checked box makes the pipe arrangement follow the icon rotation.
+	Private Sub CHK_SyncArrangement_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CHK_SyncArrangement.CheckStateChanged
+		If CHK_SyncArrangement.CheckState = System.Windows.Forms.CheckState.Checked Then
+			Rotation = FormJctObj.IconRotation
+			ChangeGraphics()
+		End If
+	End Sub
+
+	Private Sub CMB_CustomList_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CMB_CustomList.SelectedIndexChanged
+		Dim NewIndex As Integer
+
+		If EXE_Mode Then On Error Resume Next
+
+		If CMB_CustomList.Text = "(None)" Or CMB_CustomList.SelectedIndex < 0 Then Exit Sub
+		If LoadFlag Then Exit Sub
+
+		LoadFlag = True
+
+		NewIndex = GetCustomCompIndex(CMB_CustomList.Text)
+		If NewIndex <= 0 Then
+			MsgBox("Could not find specified custom junction type in user database.", MsgBoxStyle.Information, AFTAppName)
+			LoadFlag = False
+			Exit Sub
+		End If
+
+		LoadDataFromCustomObj(NewIndex)
+	End Sub
+
+	Private Sub CMB_SameAs_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CMB_SameAs.SelectedIndexChanged
+		Dim JctObjIndex As Integer
+
+		If EXE_Mode Then On Error Resume Next
+
+		If LoadFlag Then Exit Sub
+		If Len(CMB_SameAs.Text) = 0 Then Exit Sub
+
+		JctObjIndex = CMB_SameAs.AFTListSelectedValue
+		If (CMB_SameAs.Text = "Parent Junction Data") And (CMB_SameAs.SelectedIndex = 0) Then
+			CopyOtherJct(JctObjIndex, 0, True)
+		Else
+			If JctObjIndex = CurrentJctIndex Then Exit Sub
+			CopyOtherJct(JctObjIndex, JctObj(JctObjIndex).Number, False)
+		End If
+
+		CMB_SameAs.SelectedIndex = -1
+
+		If HighlightOn = -1 Then ToggleHighlightTwice()
+	End Sub
+
+	' The data chosen in PipeSameAsForm are copied through the scratch slot JctObj(0).
+	Private Sub CopyOtherJct(ByRef OtherJctIndex As Integer, ByRef OtherJctTag As Integer, ByRef CopyParentData As Boolean)
+		Dim TheSameAsFormObj As PipeSameAsForm
+
+		If EXE_Mode Then On Error Resume Next
+
+		If OtherJctIndex = 0 Then Exit Sub
+		If CopyParentData And CurrentJctIndex = 0 Then Exit Sub
+
+		If CurrentJctIndex > 0 Or JctObj(0) Is Nothing Then
+			JctObj(0) = New CJctCommon
+			JctObj(0).InitializeJctType(7)
+		End If
+
+		Call Transfer_TeeWye_Data()
+		JctObj(0).CopyMeFrom(FormJctObj, 5)
+
+		TheSameAsFormObj = New PipeSameAsForm
+		With TheSameAsFormObj
+			.OtherObjTag = OtherJctTag
+			.OtherObjIndex = OtherJctIndex
+			If CopyParentData Then
+				.OtherJctType = FormJctObj.JctType
+				.ShowJctSameAsParent(Me)
+			Else
+				.ShowJctSameAs(Me)
+			End If
+			If .Cancelled Then
+				If CurrentJctIndex > 0 Then JctObj(0) = Nothing
+				Exit Sub
+			End If
+		End With
+
+		FormJctObj.CopyMeFrom(JctObj(0), 5)
+
+		LoadFlag = True
+		Call Load_TeeWyeData()
+		LoadFlag = False
+
+		If CurrentJctIndex > 0 Then JctObj(0) = Nothing
+	End Sub
 End Class

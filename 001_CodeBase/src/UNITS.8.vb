@@ -389,25 +389,26 @@ Partial Module UNITS
   End Function
 
   ''' <summary>
-  ''' Enables the English units (UnitSystem 0) of family FamilyType; the others keep their status.
+  ''' Enables the English units and those of both systems (UnitSystem 1 and 0) of family
+  ''' FamilyType; the others keep their status.
   ''' </summary>
   Public Sub SelectEnglishUnits(ByVal FamilyType As Integer)
     Dim Index As Integer
 
     For Index = 1 To UnitFamily(FamilyType).NumUnits
-      If UnitFamily(FamilyType).UnitType(Index).UnitSystem = 0 Then EnableUnits(FamilyType, Index)
+      If UnitFamily(FamilyType).UnitType(Index).UnitSystem <> unitsystemEnum.unitsystemSI Then EnableUnits(FamilyType, Index)
     Next Index
   End Sub
 
   ''' <summary>
-  ''' Enables the metric and SI units (UnitSystem 1 and 2) of family FamilyType; the others keep
-  ''' their status.
+  ''' Enables the SI units and those of both systems (UnitSystem 2 and 0) of family FamilyType;
+  ''' the others keep their status.
   ''' </summary>
   Public Sub SelectSIUnits(ByVal FamilyType As Integer)
     Dim Index As Integer
 
     For Index = 1 To UnitFamily(FamilyType).NumUnits
-      If UnitFamily(FamilyType).UnitType(Index).UnitSystem >= 1 Then EnableUnits(FamilyType, Index)
+      If UnitFamily(FamilyType).UnitType(Index).UnitSystem <> unitsystemEnum.unitsystemEnglish Then EnableUnits(FamilyType, Index)
     Next Index
   End Sub
 

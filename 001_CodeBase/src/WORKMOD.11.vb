@@ -293,9 +293,9 @@ Partial Module WORKMOD
         Cursor.Current = Cursors.WaitCursor
 
         BuildClipString(CString, numobjects)
-        ' With nothing selected, the clipboard and the undo state are left as they were and the
-        ' cursor is restored.
-        If numobjects = 0 Then
+        ' BuildClipString returns its error flag here. On an error the clipboard and the undo state
+        ' are left as they were and the cursor is restored.
+        If numobjects <> 0 Then
             CString = ""
             Cursor.Current = Cursors.Default
             Exit Sub

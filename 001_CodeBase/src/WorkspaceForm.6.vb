@@ -627,6 +627,7 @@ Partial Friend Class WorkspaceForm
 
     Friend Sub tb_P_SelectAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         DiagramWS.SelectAll()
+        UpdateSelectionCount()
 
 
     End Sub

@@ -26,6 +26,8 @@ Partial Public Class Workspace_Layers_UC
 
     Public Sub New()
         InitializeComponent()
+        ' The root nodes (color maps, standard) that LoadNodes and the tree's handlers expect.
+        Initialize()
     End Sub
 
     <System.Diagnostics.DebuggerNonUserCode()> _

@@ -13,7 +13,7 @@ Partial Class eLManager
 #Region " Local Variables "
 
 #End Region
-    Private Sub cmdActivate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmdActivate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnActivate.Click
         Logstring = ""
         Dim success As Boolean = True
         Try
@@ -128,7 +128,7 @@ Partial Class eLManager
         Return False
     End Function
 
-    Private Sub cmdReturnLicense_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmdReturnLicense_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnReturnLicense.Click
 
         Dim s As String
         Try
@@ -238,12 +238,12 @@ Partial Class eLManager
         End Try
     End Sub
 
-    Private Sub cmdClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmdClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click
         CancelAndExit = True
         Me.Close()
     End Sub
 
-    Private Sub cmdGenerateActivation_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmdGenerateActivation_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnGenerateActivation.Click
         My.Computer.FileSystem.WriteAllText(elGlobalRegFile, Me.txtLicenseCode.Text, False, System.Text.Encoding.Unicode)
         Dim Msg As String = ""
         If elLoadRegistrationInfo(Msg) Then
@@ -276,7 +276,7 @@ Partial Class eLManager
         End Try
     End Sub
 
-    Private Sub cmdImportCert_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmdImportCert_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnImportCert.Click
         Try
             ShaferError = oShafer.ImportActivationCert(txtLicenseCode.Text, txtCert.Text)
             If ShaferError <> 0 Then
@@ -325,7 +325,7 @@ Partial Class eLManager
         End Try
     End Sub
 
-    Private Sub cmdDeactivateCert_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmdDeactivateCert_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDeactivateCert.Click
         Dim license As String = ""
         Dim Msg As String
         Try
@@ -351,11 +351,11 @@ Partial Class eLManager
 
     End Sub
 
-    Private Sub cmdCopyActCert_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmdCopyActCert_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCopyActCert.Click
         My.Computer.Clipboard.SetText(txtRemoteActivationCertificate.Text)
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnLog.Click
         Dim f As New eLLog
         f.DisplayText = Me.Logstring
         f.ShowDialog()

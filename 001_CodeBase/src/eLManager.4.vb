@@ -359,7 +359,7 @@ Partial Friend Class eLManager
 
     End Sub
 
-    Private Sub grd_Info_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub grd_Info_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles grdInfo.CellDoubleClick
 
         If e.RowIndex < 0 Then Exit Sub
 
@@ -391,7 +391,7 @@ Partial Friend Class eLManager
 
     End Sub
 
-    Private Sub DataGridView1_CellPainting(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellPaintingEventArgs)
+    Private Sub DataGridView1_CellPainting(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellPaintingEventArgs) Handles grdInfo.CellPainting
 
         ' Column indices are fixed. Column 3 is green only for the exact text "ACTIVATED", and
         ' columns 1 and 2 turn cyan for the row that belongs to this computer.
@@ -450,7 +450,7 @@ Partial Friend Class eLManager
 
 #Region " Grid "
 
-    Private Sub grd_Features_CellContentClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub grd_Features_CellContentClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles grdFeatures.CellContentClick
         Try
             Me.Cursor = Cursors.WaitCursor
             EnableStuff(Me, False)
@@ -543,7 +543,7 @@ Partial Friend Class eLManager
     ''' The status column is coloured by prefix: "Available" is green, "Checked Out" is blue and
     ''' everything else is red. Other cells are GhostWhite and headers are Gainsboro.
     ''' </summary>
-    Private Sub DataGridView2_CellPainting(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellPaintingEventArgs)
+    Private Sub DataGridView2_CellPainting(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellPaintingEventArgs) Handles grdFeatures.CellPainting
 
         If e.ColumnIndex = 3 And e.RowIndex >= 0 Then
             Dim val As String = ""
@@ -605,7 +605,7 @@ Partial Friend Class eLManager
 
 #Region " CheckBox "
 
-    Private Sub chk_CheckAll_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub chk_CheckAll_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkCheckAll.CheckedChanged
         chkCheckAll.Invalidate()
         Me.Cursor = Cursors.WaitCursor
         EnableStuff(Me, False)
@@ -658,7 +658,7 @@ Partial Friend Class eLManager
     End Sub
 
 
-    Private Sub Button5_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Button5_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnRemote.Click
         Dim ret As Boolean
         ret = True
 
@@ -689,7 +689,7 @@ Partial Friend Class eLManager
     End Sub
 
 
-    Private Sub cmdCloseRemote_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmdCloseRemote_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCloseRemote.Click
         If frmRemote Is Nothing Then
             'nothing
         Else
@@ -697,7 +697,7 @@ Partial Friend Class eLManager
         End If
     End Sub
 
-    Private Sub cmdCloseInfo_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmdCloseInfo_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCloseInfo.Click
         If frmInfo Is Nothing Then
             'nothing
         Else
@@ -715,7 +715,7 @@ Partial Friend Class eLManager
 #End Region
 
 
-    Private Sub LinkLabel1_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs)
+    Private Sub LinkLabel1_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lnkActivate.LinkClicked
         Process.Start("https://www.activationportal.me/selfservice/activation.aspx?Type=1&cid=CUSTOMER_ID&pid=PRODUCT_ID&lang=en-US")
     End Sub
     ' The session state shown in the status list: remote session and virtual machine checks.

@@ -23,7 +23,7 @@ Partial Friend Class eLManager
         System.Diagnostics.Process.Start("https://www.activationportal.me/selfservice/deactivation.aspx?Type=2&cid=YOUR_CUSTOMER_ID&pid=YOUR_PRODUCT_ID&lang=en-US")
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCopyLink.Click
         My.Computer.Clipboard.SetText("https://www.activationportal.me/selfservice/activation.aspx?Type=1&cid=YOUR_CUSTOMER_ID&pid=YOUR_PRODUCT_ID&lang=en-US")
     End Sub
 
@@ -31,7 +31,7 @@ Partial Friend Class eLManager
         My.Computer.Clipboard.SetText("https://www.activationportal.me/selfservice/deactivation.aspx?Type=2&cid=YOUR_CUSTOMER_ID&pid=YOUR_PRODUCT_ID&lang=en-US")
     End Sub
 
-    Private Sub grd_Info_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub grd_Info_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles grdInfo.CellContentClick
         If (e.ColumnIndex = 0) Then
             grd_Info_CellDoubleClick(sender, e)
         End If
@@ -40,7 +40,7 @@ Partial Friend Class eLManager
     Private Sub cmdUsage_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
     End Sub
 
-    Private Sub btnUsage_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnUsage_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnUsage.Click
         System.Diagnostics.Process.Start("https://portal.example/eLicenseDetail.aspx?Code=" & System.Web.HttpUtility.UrlEncode(elMod.RijndaelSimple.Encrypt(elMod.elLicenseCode, "YOUR_PASSPHRASE", "YOUR_SALT", "MD5", 2, "1234567890123456", 128)))
     End Sub
 
@@ -130,19 +130,19 @@ Partial Friend Class eLManager
         txtProxyUserName.Text = ""
     End Sub
 
-    Private Sub btn_MouseEnter(sender As Object, e As System.EventArgs)
+    Private Sub btn_MouseEnter(sender As Object, e As System.EventArgs) Handles btnClose.MouseEnter, btnUsage.MouseEnter
         If DirectCast(sender, Button).Enabled = True Then
             Me.Cursor = Cursors.Hand
         End If
     End Sub
 
-    Private Sub btn_MouseHover(sender As Object, e As System.EventArgs)
+    Private Sub btn_MouseHover(sender As Object, e As System.EventArgs) Handles btnClose.MouseHover, btnUsage.MouseHover
         If DirectCast(sender, Button).Enabled = True Then
             Me.Cursor = Cursors.Hand
         End If
     End Sub
 
-    Private Sub btn_MouseLeave(sender As Object, e As System.EventArgs)
+    Private Sub btn_MouseLeave(sender As Object, e As System.EventArgs) Handles btnClose.MouseLeave, btnUsage.MouseLeave
         If DirectCast(sender, Button).Enabled = True Then
             Me.Cursor = Cursors.Default
         End If

@@ -28,7 +28,7 @@ Friend Class AFTListItem
 
     'The internal value of the list item
     <Bindable(True)>
-    Friend Property Value() As Integer
+    Public Property Value() As Integer
         Get
             Return mValue
 
@@ -39,7 +39,7 @@ Friend Class AFTListItem
     End Property
     'The displayed text of the list item
     <Bindable(True)>
-    Friend Property Name() As String
+    Public Property Name() As String
         Get
             ' Never returns Nothing, so the Trim calls in the list controls cannot fail on a
             ' name that was set to Nothing.

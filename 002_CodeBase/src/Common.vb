@@ -1172,4 +1172,12 @@ False_reg:
     End Function
 
 
+    Friend Sub CheckParameterMagnitude(ByVal TXT_Parameter As Control, ByVal Description As String, ByVal MinValue As Double, ByVal MinValueType As Integer, ByVal MaxValue As Double, ByVal MaxValueType As Integer, ByRef CloseFormFlag As Boolean, Optional ByVal NumberOnly As Boolean = False)
+        '   *  Note: If 'CloseFormFlag' is set to true before we call CheckStd, then
+        '   *  if an error occurs we set 'CloseFormFlag' to false and do not
+        '   *  Let the calling form close.
+        '   *
+        If ParameterMagnitudeRefused(TXT_Parameter, Description, MinValue, MinValueType, MaxValue, MaxValueType, NumberOnly) Then CloseFormFlag = False
+    End Sub
+
 End Module

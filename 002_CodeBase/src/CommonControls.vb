@@ -29,9 +29,10 @@ Partial Module CommonControls
     ''' MinValueType 0 rejects values below MinValue and 1 also rejects MinValue itself.
     ''' MaxValueType 0 rejects values above MaxValue and 1 also rejects MaxValue itself. The minimum
     ''' messages are worded for a MinValue of 0. NumberOnly checks only that the entry is a number,
-    ''' as when one of a pair of bounds is given without the other.
+    ''' as when one of a pair of bounds is given without the other. True when the entry is refused,
+    ''' after the message; each program's CheckParameterMagnitude gives that to its callers.
     ''' </summary>
-    Friend Sub CheckParameterMagnitude(ByVal TXT_Parameter As Control, ByVal Description As String, ByVal MinValue As Double, ByVal MinValueType As Integer, ByVal MaxValue As Double, ByVal MaxValueType As Integer, ByRef CloseFormFlag As Boolean, Optional ByVal NumberOnly As Boolean = False)
+    Friend Function ParameterMagnitudeRefused(ByVal TXT_Parameter As Control, ByVal Description As String, ByVal MinValue As Double, ByVal MinValueType As Integer, ByVal MaxValue As Double, ByVal MaxValueType As Integer, Optional ByVal NumberOnly As Boolean = False) As Boolean
         ' *
         '   *  Purpose: Routine checks the input for a numeric entry.
         '   *  'TXT_Parameter' is the parameter TEXT object
@@ -43,10 +44,6 @@ Partial Module CommonControls
         '   *  'MaxValueType'  is the maximum type. This can be 0 (no maximum) or
         '   *                  (yes, it is possible to equal the maximum value.
         '   *                  -- Normally, vbYes except for minimum temperature.
-        '   *
-        '   *  Note: If 'CloseFormFlag' is set to true before we call CheckStd, then
-        '   *  if an error occurs we set 'CloseFormFlag' to false and do not
-        '   *  Let the calling form close.
         '   *
 
         On Error Resume Next
@@ -95,7 +92,7 @@ Partial Module CommonControls
             TXT_Parameter.Text = CSingle(TXT_Parameter.Text)
         End If
 
-        Exit Sub
+        Return False
 
 DoReturn:
         Beep()
@@ -114,9 +111,8 @@ DoReturn:
                 CType(TXT_Parameter, TextBox).SelectionLength = Len(.Text)
             End If
         End With
-        ' ByRef, so the caller sees False and can keep its form open.
-        CloseFormFlag = False
-    End Sub
+        Return True
+    End Function
 
     ' ClearContents also empties the text boxes and clears the check boxes inside the container.
     ' IncludeContainer False leaves the container itself as it is and sets the controls inside it

@@ -275,6 +275,11 @@ Partial Module CommonStrings
 
     End Function
 
+    ' An enumeration value is written as its number, as the files and connection strings read it back.
+    Friend Function ToSTR(ByVal Value As Integer) As String
+        Return Value.ToString
+    End Function
+
     Friend Function ToSTR(ByVal obj As Object) As String
         Dim Ans As String
         Try

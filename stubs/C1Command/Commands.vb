@@ -204,8 +204,9 @@ Namespace C1.Win.C1Command
             _links = New C1CommandLinks(Me)
             AddHandler _links.ListChanged,
                 Sub(s, e)
+                    ' A drop-down is filled again as it opens; only one that is open now is refilled here.
                     For Each it As ToolStripDropDownItem In Items.OfType(Of ToolStripDropDownItem)().ToArray()
-                        FillDropDown(it.DropDownItems)
+                        If it.Pressed Then FillDropDown(it.DropDownItems)
                     Next
                 End Sub
         End Sub

@@ -487,8 +487,10 @@ Namespace DevExpress.XtraTreeList.ViewInfo
 
     Public Class RowInfoCollection
         Inherits List(Of RowInfo)
+        ''' <summary>The row at a place on screen (Nothing when there is none).</summary>
         Default Public Shadows ReadOnly Property Item(index As Integer) As RowInfo
             Get
+                If index < 0 OrElse index >= Count Then Return Nothing
                 Return MyBase.Item(index)
             End Get
         End Property

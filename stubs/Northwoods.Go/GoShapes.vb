@@ -299,7 +299,8 @@ Namespace Northwoods.Go
             MyBase.New()
             Selectable = True
             Resizable = False
-            FitText()
+            ' Sized without raising OnBoundsChanged, which a derived text would get before its own constructor ran.
+            FitText(True)
         End Sub
 
         Public Overridable Property Text As String
@@ -456,7 +457,7 @@ Namespace Northwoods.Go
         End Function
 
         ''' <summary>Measures the text and, with AutoResizes, sizes the object to it keeping the Alignment spot.</summary>
-        Private Sub FitText()
+        Private Sub FitText(Optional ByVal Quiet As Boolean = False)
             If Not mAutoResizes Then Return
             Dim sz As SizeF
             Using bmp As New Bitmap(1, 1)
@@ -472,6 +473,10 @@ Namespace Northwoods.Go
                     End Using
                 End Using
             End Using
+            If Quiet Then
+                SetBoundsQuiet(New RectangleF(Bounds.Location, sz))
+                Return
+            End If
             Dim spot As Integer = If(mAlignment = NoSpot, TopLeft, mAlignment)
             Dim keep As PointF = GetSpotLocation(spot)
             Size = New SizeF(sz.Width, sz.Height)

@@ -577,7 +577,13 @@ Namespace Northwoods.Go
         ''' <summary>Selects every selectable object of the document.</summary>
         Public Overridable Sub SelectAll()
             For Each o As GoObject In mDocument.AllObjects()
-                If o.Visible AndAlso o.Selectable Then mSelection.Add(o)
+                If Not o.Visible Then Continue For
+                ' A node that is not selectable itself is selected through its selection object, as the rubber band does.
+                If o.Selectable Then
+                    mSelection.Add(o)
+                ElseIf o.SelectionObject IsNot Nothing AndAlso o.SelectionObject.Selectable Then
+                    mSelection.Add(o.SelectionObject)
+                End If
             Next
             RaiseSelectionFinished()
         End Sub

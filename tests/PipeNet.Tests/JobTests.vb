@@ -53,6 +53,46 @@ Public Class JobTests
     End Sub
 
     <Fact>
+    Public Sub SampleModelRunsWithMassBalanceAtEveryJunction()
+        ' The sample model ships beside the program.
+        Dialogs.AnswerFile(IO.Path.Combine(IO.Path.GetDirectoryName(GetType(MDI_Form).Assembly.Location), "Sample.aro"))
+        FORMMDI.MNU_FileOpenProject()
+        Assert.Equal(3, MaxJctIndex)
+        Assert.Equal(2, MaxPipeIndex)
+        FORMMDI.MNU_AnalysisRun()
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.True(PipeResults(1).Mdot > 0)
+        ' Flow in less flow out at each junction that is not a boundary (tank, assigned pressure).
+        For j As Integer = 1 To MaxJctIndex
+            If JctObj(j).JctType = JunctionTypeEnum.TANK OrElse JctObj(j).JctType = JunctionTypeEnum.PRESSURE_KNOWN Then Continue For
+            Dim Net As Double = 0
+            For k As Integer = 1 To JctObj(j).NumberOfPipes
+                Dim p As Integer = JctObj(j).PipeIndex(k)
+                Net += If(PipeObj(p).DownstreamJctIndex = j, 1, -1) * PipeResults(p).Mdot
+            Next
+            Assert.InRange(Net, -0.000001 * PipeResults(1).Mdot, 0.000001 * PipeResults(1).Mdot)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub UndefinedModelIsRefusedWithTheChecklist()
+        BuildTwoPressureModel()
+        PipeObj(1).ID = 0
+        PipeObj(1).IsPipeDefined(True)
+        SetModelStatus(False, True, False)
+        Dim Shown As Boolean
+        SolverConverged = False
+        Dialogs.Answer(Of CheckListForm)(
+            Sub(frm)
+                Shown = True
+                frm.BTN_Close.PerformClick()
+            End Sub)
+        FORMMDI.MNU_AnalysisRun()
+        Assert.True(Shown)
+        Assert.False(SolverConverged)
+    End Sub
+
+    <Fact>
     Public Sub RunFillsTheOutputWindow()
         BuildTwoPressureModel()
         ' Otherwise Run Model shows the checklist as a modal window.

@@ -1,0 +1,87 @@
+' The pipe and junction property windows, opened from the workspace as a double click opens them.
+Public Class PipeFormsTests
+    Implements IDisposable
+
+    Public Sub New()
+        OpenMainWindow()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        CloseMainWindow()
+    End Sub
+
+    ' Shows the tab page of the window's tab control that holds Ctrl, so that its button can be
+    ' pressed.
+    Private Shared Sub ShowTabOf(ByVal Ctrl As Control, ByVal Tabs As Control)
+        Do While Ctrl.Parent IsNot Tabs
+            Ctrl = Ctrl.Parent
+        Loop
+        CallByName(Tabs, "SelectedTab", CallType.Let, Ctrl)
+    End Sub
+
+    <Fact>
+    Public Sub PipeWindowOkStoresLengthDiameterAndLosses()
+        BuildTwoPressureModel()
+        Dim TotalK As String = ""
+        Dialogs.Answer(Of PipeForm)(
+            Sub(frm)
+                frm.TXT_Length.Text = "1500"
+                frm.TXT_InnerDiameter.Text = "0.07"
+                ShowTabOf(frm.BTN_Losses, frm.TAB_Specs)
+                frm.BTN_Losses.PerformClick()
+                TotalK = frm.TXT_TotalLosses.Text
+                frm.BTN_OK.PerformClick()
+            End Sub)
+        ' Fittings & Losses: an additional K of 2.5.
+        Dialogs.Answer(Of AddLossPipeForm)(
+            Sub(frm)
+                frm.TXT_AdditionalLoss.Text = "2.5"
+                frm.BTN_OK.PerformClick()
+            End Sub)
+        FORMWorkspace.WorkspacePipeIndex = 1
+        OpenSpecWindow()
+        Assert.Empty(Dialogs.Messages)
+        Assert.Equal("2.50", TotalK)
+        Assert.Equal(1500.0!, PipeObj(1).LengthTotal)
+        Assert.Equal(0.07!, PipeObj(1).ID)
+        Assert.Contains("2.5", PipeObj(1).PipeLossString)
+    End Sub
+
+    ' Junction 3 of type JctType between the two pressure junctions (a tee gets a third pipe to a
+    ' third pressure junction), opened from the workspace: its window T gets an elevation of 12.5,
+    ' then OK or Cancel.
+    Private Shared Sub EditJunctionElevation(Of T As Form)(ByVal JctType As JunctionTypeEnum, ByVal Ok As Boolean)
+        If MaxJctIndex > 0 Then
+            ModelSavedFlag = True
+            FORMMDI.MNU_FileNew()
+        End If
+        BuildTwoPressureModel()
+        Dim Api As New AFTAPI.AFTAPIService
+        Assert.Equal("", Api.AFTAPIAddJctByCoords(JctType, 3, 250, 300))
+        Assert.Equal("", Api.AFTAPIAddPipe(2, 1, 3))
+        Assert.Equal("", Api.AFTAPIAddPipe(3, 3, 2))
+        If JctType = JunctionTypeEnum.TEE_AND_WYE Then
+            Assert.Equal("", Api.AFTAPIAddJctByCoords(JunctionTypeEnum.PRESSURE_KNOWN, 4, 250, 500))
+            Assert.Equal("", Api.AFTAPIAddPipe(4, 3, 4))
+        End If
+        AutoConnectAll(False)
+        Dim J As Integer = JctIndexFromTag(3)
+        Dialogs.Answer(Of T)(
+            Sub(frm)
+                CallByName(frm, "TXT_Elevation", CallType.Get).Text = "12.5"
+                CallByName(frm, If(Ok, "BTN_OK", "BTN_Cancel"), CallType.Get).PerformClick()
+            End Sub)
+        FORMWorkspace.WorkspaceJctIndex = J
+        OpenSpecWindow()
+        Assert.Empty(Dialogs.Messages)
+        Assert.Equal(If(Ok, 12.5!, 0!), JctObj(J).Elevation)
+    End Sub
+
+    <Fact>
+    Public Sub JunctionWindowsOkStoreTheirData()
+        EditJunctionElevation(Of TankForm)(JunctionTypeEnum.TANK, True)
+        EditJunctionElevation(Of TankForm)(JunctionTypeEnum.TANK, False)
+        EditJunctionElevation(Of TeeWyeForm)(JunctionTypeEnum.TEE_AND_WYE, True)
+    End Sub
+
+End Class

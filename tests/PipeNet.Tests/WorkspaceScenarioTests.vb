@@ -1,0 +1,74 @@
+' Workspace and scenario manager jobs, from the main window's handlers behind the licence check.
+Public Class WorkspaceScenarioTests
+    Implements IDisposable
+
+    Public Sub New()
+        OpenMainWindow()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        CloseMainWindow()
+    End Sub
+
+    ' Edit, Select All then Copy and Paste puts a copy of the selected pipe on the workspace.
+    <Fact>
+    Public Sub SelectAllCopyPasteAddsACopy()
+        BuildTwoPressureModel()
+        FORMMDI.MNU_EditSelectAll()
+        Assert.Equal(1, NumberSelectedPipes)
+        Clipboard.Clear()
+        FORMMDI.MNU_EditCopy()
+        FORMMDI.MNU_EditPaste(WORKMOD.ProcessClipStrOffsetEnum.AvailableSpace)
+        Assert.Equal(2, MaxPipeIndex)
+        Assert.Equal(1000.0!, PipeObj(2).LengthTotal)
+        Assert.Empty(Dialogs.Messages)
+    End Sub
+
+    ' The scenario manager's Create Child, Load, Rename and Delete: a change made in the child
+    ' stays in the child.
+    <Fact>
+    Public Sub ChildScenarioKeepsItsOwnData()
+        Dim Api As New AFTAPI.AFTAPIService
+        Assert.Equal("", Api.AFTAPIAddJctByCoords(JunctionTypeEnum.PRESSURE_KNOWN, 1, 100, 100))
+        JctObj(JctIndexFromTag(1)).JPresKnown.Pressure = 14.8!
+        FORMMDI.MNU_ViewScenarioManager()
+        Dim Manager As ScenarioMgrControl = FORMMDI.ScenarioMgrControl1
+        Dim Tree As TreeView = Manager.TVW_Scenarios
+        Tree.SelectedNode = Tree.Nodes(0)
+        Dialogs.Answer(Of NameForm)(Sub(f)
+                                         f.TXT_Name.Text = "Child"
+                                         f.BTN_OK.PerformClick()
+                                     End Sub)
+        Click(Manager, Manager.tsb_CreateChild)
+        Assert.Equal(2, ScenarioMgr.NumScenarios)
+        Assert.EndsWith("Child", ScenarioMgr.CurrentPathName)
+        JctObj(JctIndexFromTag(1)).JPresKnown.Pressure = 20.0!
+
+        Tree.SelectedNode = Tree.Nodes(0)
+        Manager.LoadSelectedScenario(Tree, True)
+        Assert.Equal(14.8!, JctObj(JctIndexFromTag(1)).JPresKnown.Pressure)
+        Tree.SelectedNode = Tree.Nodes(0).Nodes(0)
+        Manager.LoadSelectedScenario(Tree, True)
+        Assert.Equal(20.0!, JctObj(JctIndexFromTag(1)).JPresKnown.Pressure)
+
+        Dialogs.Answer(Of NameForm)(Sub(f)
+                                         f.TXT_Name.Text = "Renamed"
+                                         f.BTN_OK.PerformClick()
+                                     End Sub)
+        Click(Manager, Manager.mRename)
+        Assert.Equal("Renamed", Tree.Nodes(0).Nodes(0).Text)
+
+        Tree.SelectedNode = Tree.Nodes(0).Nodes(0)
+        Dialogs.AnswerMessage(DialogResult.Yes)
+        Click(Manager, Manager.mDelete)
+        Assert.Equal(1, ScenarioMgr.NumScenarios)
+        Assert.Equal(14.8!, JctObj(JctIndexFromTag(1)).JPresKnown.Pressure)
+        Assert.Equal(1, Dialogs.Messages.Count)
+    End Sub
+
+    ' A click on one of the scenario manager's commands, as its command holder passes it on.
+    Private Shared Sub Click(ByVal Manager As ScenarioMgrControl, ByVal Command As C1.Win.C1Command.C1Command)
+        GetType(ScenarioMgrControl).GetMethod("Command_ItemClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Manager, New Object() {Command, New C1.Win.C1Command.ClickEventArgs(New C1.Win.C1Command.C1CommandLink(Command))})
+    End Sub
+
+End Class
