@@ -64,11 +64,11 @@ Partial Module CommonNumbers
         End If
     End Function
 
-    ' Number written with the output number format for values from Low to High; Digits -1 takes
-    ' the output preference's digits.
+    ' Number written with the output number format for values from Low to High (a composite
+    ' format, "{0:...}"); Digits -1 takes the output preference's digits.
     Friend Function FormattedNumber(ByVal Number As Double, ByVal Low As Double, ByVal High As Double, Optional ByVal Digits As Integer = -1) As String
         If Digits < 0 Then Digits = OutputData.Digits
-        Return Format(Number, GenerateNumberFormat(Low, High, Digits))
+        Return String.Format(GenerateNumberFormat(Low, High, Digits), Number)
     End Function
 
     Friend Sub SwapIntegers(ByRef Number1 As Integer, ByRef Number2 As Integer)

@@ -92,7 +92,9 @@ Partial Module SolveMod
             Params = JctOutputParams
             NumObjs = JctOutputOrder.GetUpperBound(0)
         End If
-        If Order Is Nothing Then NumCols = 0 Else NumCols = Order.Length
+        ' The display orders are 1-based: entry 0 holds no parameter.
+        NumCols = If(IsPipe, OutputData.NumPipeParamsUsed, OutputData.NumJctParamsUsed)
+        If Order Is Nothing Then NumCols = 0 Else NumCols = Math.Min(NumCols, Order.GetUpperBound(0))
 
         With Grid
             .Rows = NumObjs + 1
@@ -110,15 +112,27 @@ Partial Module SolveMod
                 .set_RowData(r, Idx)
             Next r
             For c = 1 To NumCols
-                Units = Order(c - 1).OutputDisplayUnits
+                Units = Order(c).OutputDisplayUnits
                 If Units = "None" Then Units = ""
-                Dim ParamID As Integer = Order(c - 1).ParamID
+                Dim ParamID As Integer = Order(c).ParamID
                 Dim Header As String = ""
+                Dim TextOnly As Boolean = False
                 If Params IsNot Nothing AndAlso ParamID >= 0 AndAlso ParamID <= Params.GetUpperBound(0) AndAlso Params(ParamID) IsNot Nothing Then
                     Header = Params(ParamID).HeaderNoUnits
+                    TextOnly = Params(ParamID).TextOnlyOutput
                 End If
                 If Len(Units) > 0 Then Header = Header & vbCrLf & "(" & Units & ")"
                 .set_TextMatrix(0, c, Header)
+                If TextOnly Then
+                    ' Names, sizes and the like are shown as their text.
+                    Dim Texts() As String = Nothing
+                    If IsPipe Then GetPipeInputVars(Texts, ParamID) Else GetJctInputVars(Texts, ParamID)
+                    For r = 1 To NumObjs
+                        If IsPipe Then Idx = PipeOutputOrder(r) Else Idx = JctOutputOrder(r)
+                        If Texts IsNot Nothing AndAlso Idx <= Texts.GetUpperBound(0) Then .set_TextMatrix(r, c, Texts(Idx))
+                    Next r
+                    Continue For
+                End If
                 ReDim Values(0)
                 If IsPipe Then
                     GetPipeOutputVars(Values, ParamID, Units, -1, False, True, -1, False, 3)
