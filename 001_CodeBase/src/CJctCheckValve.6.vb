@@ -682,4 +682,24 @@ Partial Friend Class CJctCheckValve
         ReDim mvarConstraintName(1)
     End Sub
 
+    ''' <summary>
+    ''' Copies this type's data from another junction of the same type; others copy nothing.
+    ''' </summary>
+    Public Sub CopyJctTypeFrom(ByRef OtherJct As CJctCommon, Optional ByRef CopyLevel As Integer = 0)
+        Dim DataString As String
+        Dim IPos As Integer
+        Dim ErrFlag As Integer
+        Dim SaveNumPipes As Integer
+
+        If EXE_Mode Then On Error Resume Next
+
+        If OtherJct.JctType <> JunctionTypeEnum.CHECK_VALVE Then Exit Sub
+        SaveNumPipes = NumJctTypePipes
+        NumJctTypePipes = OtherJct.JCheckValve.NumJctTypePipes
+        DataString = OtherJct.JCheckValve.BuildJctTypeData(False)
+        IPos = 2 ' past the leading comma the data starts with
+        ParseJctTypeData(DataString, IPos, sepTypeEnum.SepTypeComma, False, JctTypeVerNum, ErrFlag)
+        NumJctTypePipes = SaveNumPipes
+    End Sub
+
 End Class

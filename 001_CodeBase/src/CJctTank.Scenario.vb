@@ -33,7 +33,7 @@ Partial Friend Class CJctTank
                 NoScenarioPipes = NumScenarioPipes
             End If
             EntryNumber = 401
-            CompareVariableDataString(ActionType, 5, EntryNumber, 1, OutputString, NoScenarioPipes, IPos, ScenarioString, NumParentPipes, ParentPos, ParentString, SepType, JctTypeDataSource, ScenarioName, 0, False, -999)
+            CompareVariableDataString(ActionType, 1, EntryNumber, 5, OutputString, NoScenarioPipes, IPos, ScenarioString, NumParentPipes, ParentPos, ParentString, SepType, JctTypeDataSource, ScenarioName, 0, False, -999)
         End If
 
         ' Depth code and units, surface pressure, density, temperature, balances, pipe elevation.

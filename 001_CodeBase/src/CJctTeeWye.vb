@@ -25,10 +25,11 @@ Friend Class CJctTeeWye
         compTee = JunctionTypeEnum.TEE_AND_WYE
     End Enum
 
-    ' Modes of the data compare.
+    ' Modes of the data compare: the action numbers the other junctions pass (4 records where each
+    ' field came from, 3 builds the custom data only).
     Private Enum modecompareENUM
-        modecompareBUILDCDBNoClobber = 0
-        modecompareREAD = 1
+        modecompareBUILDCDBNoClobber = 4
+        modecompareREAD = 3
     End Enum
 	
 	''' <summary>

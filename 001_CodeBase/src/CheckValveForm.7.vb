@@ -575,4 +575,111 @@ Partial Friend Class CheckValveForm
 		Call SizeGridGeneric(GRD_Constants, 10, 0, False, False)
 		If HighlightOn = -1 Then Call ToggleHighlightTwice()
 	End Sub
+
+	''' <summary>
+	''' Kv takes the Cv layout with Kv captions.
+	''' </summary>
+	Private Sub OPT_Loss_KvConstant_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OPT_Loss_KvConstant.CheckedChanged
+		If EXE_Mode Then On Error Resume Next
+		If Not OPT_Loss_KvConstant.Checked Then Exit Sub
+		If Not LoadFlag Then
+			ChkCustomVal(CMB_CustomList)
+			FormJctObj.SpecificJunctionType.CurveFitType = curvefittypeEnums.curvefittypePolynomial
+		End If
+		
+		LossControlArrangement(Me, 0)
+		
+		LBL_Loss.Text = "K&v:"
+		LBL_xt.Visible = True
+		TXT_xt.Visible = True
+		BTN_CVInfo.Enabled = True
+		BTN_FLInfo.Visible = True
+		BTN_FDInfo.Visible = True
+		BTN_IDInfo.Visible = True
+		BTN_CVGuide.Visible = True
+		LBL_FD.Visible = True
+		LBL_FDOptional.Visible = True
+		TXT_FD.Visible = True
+		LBL_FL.Visible = True
+		LBL_FLOptional.Visible = True
+		TXT_FL.Visible = True
+		LBL_ID.Visible = True
+		LBL_IDOptional.Visible = True
+		TXT_ID.Visible = True
+		CMB_IDUnits.Visible = True
+		
+		EnableControlsInContainer(Me, FRM_RestrictedArea, False, False, True)
+		
+		If TXT_Loss.Text = "0" Then
+			TXT_Loss.Text = ""
+		End If
+		
+		If IsAutomatedSizingUsedAny() Then
+			TAB_Curve.SelectedIndex = 0
+			TAB_Curve_Graph.TabVisible = False
+			TAB_Parameters.TabVisible = False
+		Else
+			TAB_Curve.Visible = False
+		End If
+		
+		Call SpecWindowLoadMultiplierHeaders(Me, True, "Kv", True, False, False, 0)
+		
+		If TXT_Loss.Enabled And TXT_Loss.Visible Then TXT_Loss.Focus()
+		
+		Call LoadTransientGridHeaders()
+		Call SizeGridGeneric(GRD_Constants, 10, 0, False, False)
+		If HighlightOn = -1 Then Call ToggleHighlightTwice()
+	End Sub
+	
+	''' <summary>
+	''' Constant K: the Cv entries (xt, FL, FD, ID) are hidden and the restricted area frame is
+	''' enabled again.
+	''' </summary>
+	Private Sub OPT_Loss_KConstant_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OPT_Loss_KConstant.CheckedChanged
+		If EXE_Mode Then On Error Resume Next
+		If Not OPT_Loss_KConstant.Checked Then Exit Sub
+		If Not LoadFlag Then
+			ChkCustomVal(CMB_CustomList)
+			FormJctObj.SpecificJunctionType.CurveFitType = curvefittypeEnums.curvefittypePolynomial
+		End If
+		
+		LossControlArrangement(Me, 0)
+		
+		LBL_Loss.Text = "&K:"
+		LBL_xt.Visible = False
+		TXT_xt.Visible = False
+		BTN_CVInfo.Enabled = False
+		BTN_FLInfo.Visible = False
+		BTN_FDInfo.Visible = False
+		BTN_IDInfo.Visible = False
+		BTN_CVGuide.Visible = False
+		LBL_FD.Visible = False
+		LBL_FDOptional.Visible = False
+		TXT_FD.Visible = False
+		LBL_FL.Visible = False
+		LBL_FLOptional.Visible = False
+		TXT_FL.Visible = False
+		LBL_ID.Visible = False
+		LBL_IDOptional.Visible = False
+		TXT_ID.Visible = False
+		CMB_IDUnits.Visible = False
+		
+		EnableControlsInContainer(Me, FRM_RestrictedArea, True, False, True)
+		
+		If IsAutomatedSizingUsedAny() Then
+			TAB_Curve.SelectedIndex = 0
+			TAB_Curve_Graph.TabVisible = False
+			TAB_Parameters.TabVisible = False
+		Else
+			TAB_Curve.Visible = False
+		End If
+		
+		Call SpecWindowLoadMultiplierHeaders(Me, True, "K", True, False, False, 0)
+		
+		If TXT_Loss.Enabled And TXT_Loss.Visible Then TXT_Loss.Focus()
+		
+		Call LoadTransientGridHeaders()
+		Call SizeGridGeneric(GRD_Constants, 10, 0, False, False)
+		If HighlightOn = -1 Then Call ToggleHighlightTwice()
+	End Sub
 End Class

@@ -715,4 +715,153 @@ get_out:
         End If
     End Sub
 
+	Private Sub GRD_Constants_AfterEdit(ByVal eventSender As System.Object, ByVal eventArgs As C1.Win.C1FlexGrid.RowColEventArgs) Handles GRD_Constants.AfterEdit
+		RowOnFocusConst = 0
+		ColOnFocusConst = 0
+		
+		With GRD_Constants
+			
+			Select Case .RowData(eventArgs.Row)
+				
+				Case GridDataType.gridDataTypeFlowParameter
+                    ' The units row sits directly below its parameter row (Row + 1). It is reset
+                    ' to the preferred units only when the parameter type actually changes. If the
+                    ' type matches no case, the old units text is kept and stored.
+                    If FormJctObj.SpecificJunctionType.FlowType <> NewGridComboIndex Then
+                        FormJctObj.SpecificJunctionType.FlowType = NewGridComboIndex
+                        Select Case FormJctObj.SpecificJunctionType.FlowType
+                            Case FlowTypeEnum.TYPE_VOLFLOW
+                                .TextMatrix(eventArgs.Row + 1, eventArgs.Col) = COMPDATA.ParameterData.PreferredUnits(4)
+                            Case FlowTypeEnum.TYPE_MASSFLOW
+                                .TextMatrix(eventArgs.Row + 1, eventArgs.Col) = COMPDATA.ParameterData.PreferredUnits(5)
+                            Case FlowTypeEnum.TYPE_VELOCITY
+                                .TextMatrix(eventArgs.Row + 1, eventArgs.Col) = COMPDATA.ParameterData.PreferredUnits(3)
+                            Case FlowTypeEnum.TYPE_REYNOLDS
+                                ' Reynolds number is dimensionless, so it has no units to pick.
+                                .TextMatrix(eventArgs.Row + 1, eventArgs.Col) = "None"
+                        End Select
+
+                        FormJctObj.SpecificJunctionType.FlowUnits = .TextMatrix(eventArgs.Row + 1, eventArgs.Col)
+                    End If
+
+					DisplaySpecWinCurveData((Me), FormJctObj, 2)
+					DisplaySpecWinCurveData((Me), FormJctObj, 3)
+					
+				Case GridDataType.gridDataTypeFlowUnits
+					
+                    FormJctObj.SpecificJunctionType.FlowUnits = .Text
+					' A units-only change refreshes view 2 alone, while a parameter change above
+					' refreshes views 2 and 3.
+					DisplaySpecWinCurveData((Me), FormJctObj, 2)
+					
+				Case GridDataType.gridDataTypePressureParameter
+					
+                    If FormJctObj.SpecificJunctionType.PressureType <> NewGridComboIndex Then
+                        FormJctObj.SpecificJunctionType.PressureType = NewGridComboIndex
+                        Select Case FormJctObj.SpecificJunctionType.PressureType
+                            Case PressureTypeEnum.TYPE_HGL
+                                .TextMatrix(eventArgs.Row + 1, eventArgs.Col) = COMPDATA.ParameterData.PreferredUnits(0)
+                            Case PressureTypeEnum.TYPE_PRESSURE
+                                .TextMatrix(eventArgs.Row + 1, eventArgs.Col) = COMPDATA.ParameterData.PreferredUnits(11)
+                        End Select
+                        FormJctObj.SpecificJunctionType.PressureUnits = .TextMatrix(eventArgs.Row + 1, eventArgs.Col)
+                    End If
+
+					DisplaySpecWinCurveData((Me), FormJctObj, 2)
+					DisplaySpecWinCurveData((Me), FormJctObj, 3)
+					
+				Case GridDataType.gridDataTypePressureUnits
+                    FormJctObj.SpecificJunctionType.PressureUnits = .Text
+					DisplaySpecWinCurveData((Me), FormJctObj, 2)
+					
+				Case Is >= GridDataType.GridDataTypeLossConstants
+                    With FormJctObj.SpecificJunctionType
+                        ' A missing or non-positive axis maximum defaults to 50, so the test on
+                        ' the next line always passes.
+                        If .MaxGraphX <= 0 Then .MaxGraphX = 50
+                        ' Setting this text raises TXT_MaxAxisValue_TextChanged, which stores
+                        ' MaxGraphX again and enables BTN_UpdateGraph.
+                        If .MaxGraphX > 0 Then TXT_MaxAxisValue.Text = ToSTR(.MaxGraphX)
+                    End With
+                    ' The constant's index is its RowData minus GridDataTypeLossConstants, e.g. a
+                    ' row tagged with that base plus 2 sets CurveFitConstant(2). For rows 4 and
+                    ' up, ValidateEdit has already turned an empty entry into "0" and rejected
+                    ' non-numeric text.
+                    FormJctObj.SpecificJunctionType.CurveFitConstant((.RowData(eventArgs.Row) - GridDataType.GridDataTypeLossConstants)) = CSingle(.Text)
+					DisplaySpecWinCurveData((Me), FormJctObj, 2)
+					
+			End Select
+			
+		End With
+	End Sub
+	
+	Private Sub GRD_Constants_BeforeEdit(ByVal eventSender As System.Object, ByVal eventArgs As C1.Win.C1FlexGrid.RowColEventArgs) Handles GRD_Constants.BeforeEdit
+        ' Column 0 and rows with RowData of zero or less cannot be edited.
+        If (eventArgs.Col < 1) Or GRD_Constants.RowData(eventArgs.Row) <= 0 Then
+            ColOnFocusConst = 0
+            RowOnFocusConst = 0
+            eventArgs.Cancel = True
+        Else
+            ' The list is cleared first so that a combo from a previously edited cell does not
+            ' carry over. An empty ComboList gives a plain text editor.
+            GRD_Constants.ComboList = ""
+            If eventArgs.Col = 1 Then
+                With GRD_Constants
+                    Select Case .RowData(eventArgs.Row)
+                        Case GridDataType.gridDataTypeFlowParameter
+                            GRD_Constants.ComboList = GetGridPipeString(CInt(.RowData(eventArgs.Row)), 0, False, False)
+                        Case GridDataType.gridDataTypeFlowUnits
+                            'maybe flowtype should be part of constant data type
+                            'flowtype should be current flowtype for current constant type
+                            'I have to pass the constant index to the advisor because that's the constant
+                            'column that I'm working with. Then the flowtype function will
+                            'have to translate constant index to current flow index.
+                            GRD_Constants.ComboList = GetGridPipeString(CInt(.RowData(eventArgs.Row)), FormJctObj.SpecificJunctionType.FlowType, False, False)
+                        Case GridDataType.gridDataTypePressureParameter
+                            GRD_Constants.ComboList = GetGridPipeString((.RowData(eventArgs.Row)), 0, False, False)
+                        Case GridDataType.gridDataTypePressureUnits
+                            GRD_Constants.ComboList = GetGridPipeString((.RowData(eventArgs.Row)), FormJctObj.SpecificJunctionType.PressureType, False, False)
+                    End Select
+                End With
+            End If
+        End If
+	End Sub
+
+    Private Sub GRD_Constants_ComboCloseUp(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles GRD_Constants.ComboCloseUp
+        NewGridComboIndex = GRD_Constants.ComboIndex
+    End Sub
+
+    Private Sub GRD_Constants_KeyDownEdit(ByVal eventSender As System.Object, ByVal eventArgs As C1.Win.C1FlexGrid.KeyEditEventArgs) Handles GRD_Constants.KeyDownEdit
+
+    End Sub
+
+    Private Sub GRD_LossMultiplier_AfterEdit(ByVal eventSender As System.Object, ByVal eventArgs As C1.Win.C1FlexGrid.RowColEventArgs) Handles GRD_LossMultiplier.AfterEdit
+        RowOnFocus = 0
+        ColOnFocus = 0
+    End Sub
+
+    Private Sub GRD_LossMultiplier_BeforeEdit(ByVal eventSender As System.Object, ByVal eventArgs As C1.Win.C1FlexGrid.RowColEventArgs) Handles GRD_LossMultiplier.BeforeEdit
+        ' EditCell raises BeforeEdit again for the same cell; AfterEdit clears the stored cell.
+        If (ColOnFocus = 0 And RowOnFocus = 0) Then
+            ColOnFocus = eventArgs.Col
+            RowOnFocus = eventArgs.Row
+            GRD_LossMultiplier.EditCell()
+        End If
+    End Sub
+
+    Private Sub GRD_LossMultiplier_KeyDownEdit(ByVal eventSender As System.Object, ByVal eventArgs As C1.Win.C1FlexGrid.KeyEditEventArgs) Handles GRD_LossMultiplier.KeyDownEdit
+
+    End Sub
+
+    Private Sub GRD_LossMultiplier_BeforeMouseDown(ByVal eventSender As System.Object, ByVal eventArgs As C1.Win.C1FlexGrid.BeforeMouseDownEventArgs) Handles GRD_LossMultiplier.BeforeMouseDown
+        If eventArgs.Button = System.Windows.Forms.MouseButtons.Right Then
+            mEditGrid.Show(CType(eventSender, System.Windows.Forms.Control), eventArgs.X, eventArgs.Y)
+            eventArgs.Cancel = True
+        End If
+    End Sub
+
+    Private Sub GRD_LossMultiplier_SetupEditor(ByVal eventSender As System.Object, ByVal eventArgs As C1.Win.C1FlexGrid.RowColEventArgs) Handles GRD_LossMultiplier.SetupEditor
+        CType(Me.GRD_LossMultiplier, C1.Win.C1FlexGrid.C1FlexGridBase).Editor.ContextMenuStrip = mEditGrid
+    End Sub
+
 End Class

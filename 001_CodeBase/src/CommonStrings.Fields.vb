@@ -30,16 +30,15 @@ Partial Module CommonStrings
     ' after it follow (CompareVariableDataString). ScenarioField and ParentField are the counter
     ' fields just read, ScenarioFlag the error flag GetStringData gave the scenario's: an empty
     ' scenario field (-1) means the scenario has as many entries as the parent, a field past the
-    ' end of the string (1) that it has none. ScenarioLastEntry and ParentLastEntry receive the
-    ' numbers of the last entries when they are numbered from FirstEntry, as
-    ' CompareVariableDataString takes them; counts below MinimumCount are raised to it.
+    ' end of the string (1) that it has none. ScenarioCount and ParentCount receive the counts,
+    ' as CompareVariableDataString takes them; a count below zero is kept only when KeepNegative
+    ' is 1 (the raw data ranges, BuildRawDataScenarioData), otherwise it counts as none.
+    ' FieldsPerEntry, as its callers pass it, does not change the counts.
     ' KeepField turns 1 when the two counts differ, so that the counter is written even in a
     ' reduced string and the entries are not paired; otherwise 0. The string pointers are not
     ' moved.
-    Friend Sub SetCounterFieldInfo(ByVal ActionType As Integer, ByVal FirstEntry As Integer, ByRef ScenarioLastEntry As Integer, ByRef ScenarioPos As Integer, ByVal ScenarioString As String, ByRef ParentLastEntry As Integer, ByRef ParentPos As Integer, ByVal ParentString As String, ByVal SepType As Integer, ByRef ScenarioField As String, ByRef ParentField As String, ByRef ScenarioFlag As Integer, ByRef KeepField As Integer, ByVal MinimumCount As Integer)
-        Dim ScenarioCount As Integer
-        Dim ParentCount As Integer
-
+    Friend Sub SetCounterFieldInfo(ByVal ActionType As Integer, ByVal FieldsPerEntry As Integer, ByRef ScenarioCount As Integer, ByRef ScenarioPos As Integer, ByVal ScenarioString As String, ByRef ParentCount As Integer, ByRef ParentPos As Integer, ByVal ParentString As String, ByVal SepType As Integer, ByRef ScenarioField As String, ByRef ParentField As String, ByRef ScenarioFlag As Integer, ByRef KeepField As Integer, ByVal KeepNegative As Integer)
+        ParentCount = 0
         If Len(ParentField) > 0 Then ParentCount = CInt(Val(ParentField))
         If ScenarioFlag = 1 Then
             ScenarioCount = 0
@@ -48,13 +47,9 @@ Partial Module CommonStrings
         Else
             ScenarioCount = ParentCount
         End If
-        If ScenarioCount < MinimumCount Then ScenarioCount = MinimumCount
-        If ParentCount < MinimumCount Then ParentCount = MinimumCount
-        If ScenarioCount < 0 Then ScenarioCount = 0
-        If ParentCount < 0 Then ParentCount = 0
+        If ScenarioCount < 0 And KeepNegative <> 1 Then ScenarioCount = 0
+        If ParentCount < 0 And KeepNegative <> 1 Then ParentCount = 0
 
-        ScenarioLastEntry = FirstEntry + ScenarioCount - 1
-        ParentLastEntry = FirstEntry + ParentCount - 1
         If ScenarioCount <> ParentCount Then
             KeepField = 1
         Else

@@ -107,44 +107,43 @@ Partial Module CommonStrings
         Return False
     End Function
 
-    ' The variable part of a scenario data string: entries of FieldsPerEntry fields, numbered
-    ' FirstEntry to ScenarioLastEntry in the scenario string and ParentFirstEntry (-999: the same
-    ' as FirstEntry) to ParentLastEntry in the parent string. Both strings are read from ScenarioPos
-    ' and ParentPos on, and the pointers are left after the entries. Entries with the same number
-    ' are compared field by field with CompareDataString; a parent entry past the scenario's last
-    ' is read only to keep ParentPos in step. NoPairing (counts that differ) copies the scenario
-    ' entries as they are. EntryNumber counts the entries handled.
-    Friend Sub CompareVariableDataString(ByVal ActionType As Integer, ByVal FieldsPerEntry As Integer, ByRef EntryNumber As Integer, ByVal FirstEntry As Integer, ByRef DataString As String, ByVal ScenarioLastEntry As Integer, ByRef ScenarioPos As Integer, ByVal ScenarioString As String, ByVal ParentLastEntry As Integer, ByRef ParentPos As Integer, ByVal ParentString As String, ByVal SepType As Integer, ByRef DataOrigin As datasourceEnum, ByVal ScenarioName As String, ByVal KeepField As Integer, ByVal NoPairing As Boolean, ByVal ParentFirstEntry As Integer)
-        Dim ScenarioCount, ParentCount As Integer
-        Dim Entry, Field As Integer
+    ' The variable part of a scenario data string: ScenarioCount entries of FieldsPerEntry fields
+    ' in the scenario string and ParentCount entries of ParentFieldsPerEntry fields (-999: the
+    ' same as FieldsPerEntry) in the parent string, the counts as SetCounterFieldInfo gives them.
+    ' ObjectKind tells whose string it is (1 junction, 2 pipe, 6 raw data, 30 database). Both
+    ' strings are read from ScenarioPos and ParentPos on, and the pointers are left after the
+    ' entries. Fields in the same place are compared with CompareDataString; parent fields past
+    ' the scenario's are read only to keep ParentPos in step. NoPairing (counts that differ)
+    ' copies the scenario entries as they are. EntryNumber counts the entries handled.
+    Friend Sub CompareVariableDataString(ByVal ActionType As Integer, ByVal ObjectKind As Integer, ByRef EntryNumber As Integer, ByVal FieldsPerEntry As Integer, ByRef DataString As String, ByVal ScenarioCount As Integer, ByRef ScenarioPos As Integer, ByVal ScenarioString As String, ByVal ParentCount As Integer, ByRef ParentPos As Integer, ByVal ParentString As String, ByVal SepType As Integer, ByRef DataOrigin As datasourceEnum, ByVal ScenarioName As String, ByVal KeepField As Integer, ByVal NoPairing As Boolean, ByVal ParentFieldsPerEntry As Integer)
+        Dim ScenarioFields, ParentFields As Integer
+        Dim Field As Integer
         Dim ScenarioField As String = ""
         Dim ParentField As String = ""
         Dim ScenarioFlag, ParentFlag As Integer
         Dim FieldOrigin As datasourceEnum
 
         If FieldsPerEntry < 1 Then FieldsPerEntry = 1
-        If ParentFirstEntry = -999 Then ParentFirstEntry = FirstEntry
-        ScenarioCount = System.Math.Max(ScenarioLastEntry - FirstEntry + 1, 0)
-        ParentCount = System.Math.Max(ParentLastEntry - ParentFirstEntry + 1, 0)
+        If ParentFieldsPerEntry = -999 Then ParentFieldsPerEntry = FieldsPerEntry
+        ScenarioFields = System.Math.Max(ScenarioCount, 0) * FieldsPerEntry
+        ParentFields = System.Math.Max(ParentCount, 0) * System.Math.Max(ParentFieldsPerEntry, 1)
 
-        For Entry = 1 To System.Math.Max(ScenarioCount, ParentCount)
-            For Field = 1 To FieldsPerEntry
-                ScenarioField = ""
-                ParentField = ""
-                ScenarioFlag = 1
-                ParentFlag = 1
-                If Entry <= ScenarioCount Then READMOD.GetStringData(ScenarioString, ScenarioPos, SepType, ScenarioField, ScenarioFlag)
-                If Entry <= ParentCount Then READMOD.GetStringData(ParentString, ParentPos, SepType, ParentField, ParentFlag)
-                If Entry <= ScenarioCount Then
-                    If NoPairing Then
-                        CompareDataString(ActionType, DataString, ScenarioField, "", FieldOrigin, DataOrigin, ScenarioFlag, 1, 1)
-                    Else
-                        CompareDataString(ActionType, DataString, ScenarioField, ParentField, FieldOrigin, DataOrigin, ScenarioFlag, ParentFlag, KeepField)
-                    End If
+        For Field = 1 To System.Math.Max(ScenarioFields, ParentFields)
+            ScenarioField = ""
+            ParentField = ""
+            ScenarioFlag = 1
+            ParentFlag = 1
+            If Field <= ScenarioFields Then READMOD.GetStringData(ScenarioString, ScenarioPos, SepType, ScenarioField, ScenarioFlag)
+            If Field <= ParentFields Then READMOD.GetStringData(ParentString, ParentPos, SepType, ParentField, ParentFlag)
+            If Field <= ScenarioFields Then
+                If NoPairing Then
+                    CompareDataString(ActionType, DataString, ScenarioField, "", FieldOrigin, DataOrigin, ScenarioFlag, 1, 1)
+                Else
+                    CompareDataString(ActionType, DataString, ScenarioField, ParentField, FieldOrigin, DataOrigin, ScenarioFlag, ParentFlag, KeepField)
                 End If
-            Next Field
-            EntryNumber = EntryNumber + 1
-        Next Entry
+            End If
+        Next Field
+        EntryNumber = EntryNumber + System.Math.Max(System.Math.Max(ScenarioCount, ParentCount), 0)
     End Sub
 
     ' Number in the program's standard form: Compact writes it plainly with up to six significant

@@ -186,6 +186,7 @@ Partial Friend Class GraphDataForm
         Dim LoadString As String
         Dim Index As Integer
 
+        If PipeProfileParameters Is Nothing Then LoadPipeProfileParameters()
         With cmb_ProfileParameters
             .AFTList.Clear()
             tvw_ProfileParameters.ParametersClear()

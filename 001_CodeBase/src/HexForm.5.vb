@@ -748,4 +748,118 @@ EventExitSub:
         End If
     End Sub
 
+    Private Sub OPT_Loss_KConstant_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OPT_Loss_KConstant.CheckedChanged
+        If EXE_Mode Then On Error Resume Next
+        If Not OPT_Loss_KConstant.Checked Then Exit Sub
+
+        If Not LoadFlag Then
+            ChkCustomVal(CMB_CustomList)
+            FormJctObj.SpecificJunctionType.CurveFitType = curvefittypeEnums.curvefittypePolynomial
+        End If
+
+        LossControlArrangement(Me, 0)
+        LBL_Loss.Text = "&K:"
+
+        If IsAutomatedSizingUsedAny() Then
+            TAB_Curve.SelectedIndex = 0
+            TAB_Curve_Graph.TabVisible = False
+            TAB_Curve_ParametersAndConstants.TabVisible = False
+        Else
+            TAB_Curve.Visible = False
+        End If
+        SpecWindowLoadMultiplierHeaders(Me, True, "K", False, False, False, 0)
+
+        If TXT_Loss.Enabled And TXT_Loss.Visible And Not LoadFlag Then TXT_Loss.Focus()
+        If HighlightOn = -1 Then Call ToggleHighlightTwice()
+    End Sub
+
+    ''' <summary>
+    ''' The resistance curve loss model: the curve tabs and the Constants button are shown and the
+    ''' stored curve drawn. A user change (not a load) keeps only a polynomial or XY interpolation
+    ''' fit.
+    ''' </summary>
+    Private Sub OPT_Loss_ResistanceCurve_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OPT_Loss_ResistanceCurve.CheckedChanged
+        If EXE_Mode Then On Error Resume Next
+        If Not OPT_Loss_ResistanceCurve.Checked Then Exit Sub
+
+        If Not LoadFlag Then
+            ChkCustomVal(CMB_CustomList)
+            If FormJctObj.SpecificJunctionType.CurveFitType < curvefittypeEnums.curvefittypePolynomial Or FormJctObj.SpecificJunctionType.CurveFitType > curvefittypeEnums.curvefittypeXYInterpolation Then FormJctObj.SpecificJunctionType.CurveFitType = curvefittypeEnums.curvefittypePolynomial
+        End If
+
+        TAB_Curve.Visible = True
+        TAB_Curve_Graph.TabVisible = True
+        TAB_Curve_ParametersAndConstants.TabVisible = True
+        LossControlArrangement(Me, 1)
+        DisplaySpecWinCurveData(Me, FormJctObj, 0)
+        SpecWindowLoadMultiplierHeaders(Me, False, "", False, False, False, 0)
+
+        With BTN_Constants
+            If .Visible And .Enabled And Not LoadFlag Then .Focus() : ButtonFlash(True)
+        End With
+
+        If HighlightOn = -1 Then Call ToggleHighlightTwice()
+    End Sub
+
+    ''' <summary>
+    ''' The tube configuration model takes its loss from the tube material and friction frames, so
+    ''' no loss box, constants or curve are shown.
+    ''' </summary>
+    Private Sub OPT_Loss_TubeConfiguration_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OPT_Loss_TubeConfiguration.CheckedChanged
+        If EXE_Mode Then On Error Resume Next
+        If Not OPT_Loss_TubeConfiguration.Checked Then Exit Sub
+
+        If Not LoadFlag Then ChkCustomVal(CMB_CustomList)
+
+        LBL_Loss.Visible = False
+        TXT_Loss.Visible = False
+        BTN_Constants.Visible = False
+        TAB_Curve.Visible = False
+        FRM_TubeMaterial.Visible = True
+        FRM_Friction.Visible = True
+
+        If HighlightOn = -1 Then Call ToggleHighlightTwice()
+    End Sub
+
+    Private Sub OPT_FrictionDatabase_Unspecified_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles OPT_FrictionDatabase_Unspecified.CheckedChanged
+        If Not OPT_FrictionDatabase_Unspecified.Checked Then Exit Sub
+        EnableTextBox(TXT_Friction, True, False, False)
+        Dim fricUnitsText As String = CMB_FrictionUnits.Text
+        Load_Roughness_Text(CMB_FrictionType)
+        If UnitsExist(fricUnitsText) Then CMB_FrictionUnits.SelectedIndex = Find_ComboBox_ListIndex(CMB_FrictionUnits, fricUnitsText, False, False)
+        CMB_FrictionDatabase.Enabled = False
+    End Sub
+
+    Private Sub OPT_FrictionDatabase_Database_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles OPT_FrictionDatabase_Database.CheckedChanged
+        If Not OPT_FrictionDatabase_Database.Checked Then Exit Sub
+        CMB_FrictionDatabase.Enabled = True
+        LoadFrictionDatabase()
+    End Sub
+
+    Private Sub GRD_Constants_ComboCloseUp(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles GRD_Constants.ComboCloseUp
+        NewGridComboIndex = GRD_Constants.ComboIndex
+    End Sub
+
+    Private Sub GRD_HeatRateConstants_ComboCloseUp(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles GRD_HeatRateConstants.ComboCloseUp
+        NewGridComboIndex = GRD_HeatRateConstants.ComboIndex
+    End Sub
+
+    Private Sub GRD_LossMultiplier_BeforeMouseDown(sender As System.Object, e As C1.Win.C1FlexGrid.BeforeMouseDownEventArgs) Handles GRD_LossMultiplier.BeforeMouseDown
+        If e.Button <> Windows.Forms.MouseButtons.Right Then Return
+        mEditGrid.Show(CType(sender, Control), e.X, e.Y)
+        e.Cancel = True
+    End Sub
+
+    Private Sub GRD_LossMultiplier_SetupEditor(sender As System.Object, e As C1.Win.C1FlexGrid.RowColEventArgs) Handles GRD_LossMultiplier.SetupEditor
+        GRD_LossMultiplier.Editor.ContextMenuStrip = mEditGrid
+    End Sub
+
+    Private Sub mEditGrid_Opening(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles mEditGrid.Opening
+
+    End Sub
+
+    Private Sub GRA_Curve_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles GRA_Curve.DoubleClick
+        If BTN_UpdateGraph.Enabled Then Call BTN_UpdateGraph_Click(BTN_UpdateGraph, New System.EventArgs())
+    End Sub
+
 End Class

@@ -89,8 +89,8 @@ Partial Module JUNCTION
 
     ' What the loss constants controls of a junction window show.
     Private Enum JuncConstStatus
-        none = 0
-        gridOnly = 1
+        none = 2
+        gridOnly = 0
     End Enum
 
     ' Junction types whose pipe slots may have gaps; this program has none of them.

@@ -959,4 +959,192 @@ Restart:
         UpdateLossValue()
     End Sub
 
+    Private Sub OPT_Loss_Cd_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OPT_Loss_Cd.CheckedChanged
+        If EXE_Mode Then On Error Resume Next
+        If Not OPT_Loss_Cd.Checked Then Exit Sub
+
+        If Not LoadFlag Then
+            ChkCustomVal(CMB_CustomList)
+            FormJctObj.SpecificJunctionType.CurveFitType = curvefittypeEnums.curvefittypePolynomial
+        End If
+
+        LossControlArrangement(Me, 0)
+        LBL_Loss.Text = "Cd:"
+
+        If IsAutomatedSizingUsedAny() Then
+            TAB_Curve.SelectedIndex = 0
+            TAB_Curve_Graph.TabVisible = False
+            TAB_Curve_ParametersAndConstants.TabVisible = False
+        Else
+            TAB_Curve.Visible = False
+        End If
+        SpecWindowLoadMultiplierHeaders(Me, True, "Cd", True, False, False, 0)
+
+        If TXT_Loss.Enabled And TXT_Loss.Visible And Not LoadFlag Then TXT_Loss.Focus()
+        If HighlightOn = -1 Then Call ToggleHighlightTwice()
+    End Sub
+
+    Private Sub OPT_Loss_KConstant_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OPT_Loss_KConstant.CheckedChanged
+        If EXE_Mode Then On Error Resume Next
+        If Not OPT_Loss_KConstant.Checked Then Exit Sub
+
+        If Not LoadFlag Then
+            ChkCustomVal(CMB_CustomList)
+            FormJctObj.SpecificJunctionType.CurveFitType = curvefittypeEnums.curvefittypePolynomial
+        End If
+
+        LossControlArrangement(Me, 0)
+        LBL_Loss.Text = "&K:"
+
+        If IsAutomatedSizingUsedAny() Then
+            TAB_Curve.SelectedIndex = 0
+            TAB_Curve_Graph.TabVisible = False
+            TAB_Curve_ParametersAndConstants.TabVisible = False
+        Else
+            TAB_Curve.Visible = False
+        End If
+        SpecWindowLoadMultiplierHeaders(Me, True, "K", True, False, False, 0)
+
+        UpdateLossValue()
+
+        If TXT_Loss.Enabled And TXT_Loss.Visible And Not LoadFlag Then TXT_Loss.Focus()
+        If HighlightOn = -1 Then Call ToggleHighlightTwice()
+    End Sub
+
+    ''' <summary>
+    ''' Sharp and round edged orifices take K from the area ratios; only a round edge has an R/D
+    ''' ratio. A user specified orifice keeps its typed loss.
+    ''' </summary>
+    Private Sub OPT_OrificeType_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OPT_OrificeType_Sharp.CheckedChanged, OPT_OrificeType_Round.CheckedChanged, OPT_OrificeType_User.CheckedChanged
+        If EXE_Mode Then On Error Resume Next
+        If Not CType(sender, RadioButton).Checked Then Exit Sub
+
+        If Not LoadFlag Then ChkCustomVal(CMB_CustomList)
+
+        LBL_R_D.Enabled = OPT_OrificeType_Round.Checked
+        TXT_R_D.Enabled = OPT_OrificeType_Round.Checked
+
+        UpdateLossValue()
+
+        If HighlightOn = -1 Then Call ToggleHighlightTwice()
+    End Sub
+
+    Private Sub OPT_FlowAreaType_Area_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OPT_FlowAreaType_Area.CheckedChanged
+        If Not OPT_FlowAreaType_Area.Checked Then Exit Sub
+        If Not LoadFlag Then ChkCustomVal(CMB_CustomList)
+        UNITS.Load_Area_Units(CMB_FlowAreaUnits)
+        If Not LoadFlag Then
+            FindAreaDimensions()
+            UpdateLossValue()
+        End If
+    End Sub
+
+    Private Sub OPT_FlowAreaType_Diameter_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OPT_FlowAreaType_Diameter.CheckedChanged
+        If Not OPT_FlowAreaType_Diameter.Checked Then Exit Sub
+        If Not LoadFlag Then ChkCustomVal(CMB_CustomList)
+        UNITS.Load_Diameter_Units(CMB_FlowAreaUnits)
+        If Not LoadFlag Then
+            FindAreaDimensions()
+            UpdateLossValue()
+        End If
+    End Sub
+
+    Private Sub OPT_BackPressureType_Head_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles OPT_BackPressureType_Head.CheckedChanged
+        Call LoadInitialPressureUnits(0, CMB_BackPressureUnits, False)
+    End Sub
+
+    Private Sub OPT_BackPressureType_Pressure_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles OPT_BackPressureType_Pressure.CheckedChanged
+        Call LoadInitialPressureUnits(1, CMB_BackPressureUnits, False)
+    End Sub
+
+    Private Sub GRD_Constants_ComboCloseUp(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles GRD_Constants.ComboCloseUp
+        NewGridComboIndex = GRD_Constants.ComboIndex
+    End Sub
+
+    Private Sub GRD_LossMultiplier_BeforeMouseDown(sender As System.Object, e As C1.Win.C1FlexGrid.BeforeMouseDownEventArgs) Handles GRD_LossMultiplier.BeforeMouseDown
+        If e.Button <> Windows.Forms.MouseButtons.Right Then Return
+        mEditGrid.Show(CType(sender, Control), e.X, e.Y)
+        e.Cancel = True
+    End Sub
+
+    Private Sub GRD_LossMultiplier_SetupEditor(sender As System.Object, e As C1.Win.C1FlexGrid.RowColEventArgs) Handles GRD_LossMultiplier.SetupEditor
+        GRD_LossMultiplier.Editor.ContextMenuStrip = mEditGrid
+    End Sub
+
+    Private Sub mEditGrid_ItemClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolStripItemClickedEventArgs) Handles mEditGrid.ItemClicked
+        Me.Cursor = Cursors.WaitCursor
+        mEditGrid.Hide()
+
+        Select Case e.ClickedItem.Name
+            Case Is = mPaste.Name
+                SpecWindowPasteMultipliers(GRD_LossMultiplier)
+            Case Is = mClear.Name
+                GRD_LossMultiplier.Clear()
+                Select Case GetOption(FRM_LossModel, -1)
+                    Case 0
+                        SpecWindowLoadMultiplierHeaders(Me, True, "Cd", True, False, False, 0)
+                    Case 1
+                        SpecWindowLoadMultiplierHeaders(Me, True, "K", True, False, False, 0)
+                    Case Else
+                        SpecWindowLoadMultiplierHeaders(Me, False, "", True, False, False, 0)
+                End Select
+            Case Is = mImport.Name
+                Call SpecWindowImportMultipliers(GRD_LossMultiplier, 0)
+            Case Is = mCopy.Name
+                Call SpecWindowCopyMultipliers(GRD_LossMultiplier, False, False)
+        End Select
+
+        System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+        Me.Cursor = System.Windows.Forms.Cursors.Default
+    End Sub
+
+    Private Sub GRA_Curve_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles GRA_Curve.DoubleClick
+        If BTN_UpdateGraph.Enabled = True Then BTN_UpdateGraph_Click(BTN_UpdateGraph, New System.EventArgs())
+    End Sub
+
+    Private Sub BTN_SelectConstraint_All_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTN_SelectConstraint_All.Click
+        Call ListSelect(-1, LST_Constraints, True)
+        Call CheckOptimizationOnTab(TAB_Sizing, GetOption(FRM_Sizing, -1) - 1, GetOption(FRM_Sizing, -1), LST_Constraints.SelectedItems.Count)
+    End Sub
+
+    Private Sub BTN_SelectConstraint_Invert_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTN_SelectConstraint_Invert.Click
+        Call ListSelect(1, LST_Constraints, True)
+        Call CheckOptimizationOnTab(TAB_Sizing, GetOption(FRM_Sizing, -1) - 1, GetOption(FRM_Sizing, -1), LST_Constraints.SelectedItems.Count)
+    End Sub
+
+    Private Sub BTN_SelectConstraint_None_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTN_SelectConstraint_None.Click
+        Call ListSelect(0, LST_Constraints, True)
+        Call CheckOptimizationOnTab(TAB_Sizing, GetOption(FRM_Sizing, -1) - 1, GetOption(FRM_Sizing, -1), LST_Constraints.SelectedItems.Count)
+    End Sub
+
+    ''' <summary>
+    ''' Under the constant K model a sharp or round edged orifice shows the K its area ratios give
+    ''' (UpdateLossValue), so the box takes no typing there.
+    ''' </summary>
+    Private Sub TXT_Loss_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles TXT_Loss.KeyDown
+        Dim KeyCode As Integer = eventArgs.KeyCode
+        Dim MsgText As String
+
+        If Not LoadFlag Then ChkCustomVal(CMB_CustomList)
+
+        If Not OPT_OrificeType_User.Checked And OPT_Loss_KConstant.Checked And (KeyCode = System.Windows.Forms.Keys.Delete Or KeyCode = System.Windows.Forms.Keys.Insert) Then
+            MsgText = "Standard type orifice losses cannot be modified. To enter a"
+            MsgText = MsgText & " custom loss coefficient select the User Specified type orifice."
+            MsgBox(MsgText, MsgBoxStyle.Exclamation, AFTAppName)
+            eventArgs.Handled = True
+        End If
+    End Sub
+
+    Private Sub TXT_Loss_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles TXT_Loss.KeyPress
+        Dim MsgText As String
+
+        If Not OPT_OrificeType_User.Checked And OPT_Loss_KConstant.Checked Then
+            MsgText = "Standard type orifice losses cannot be modified. To enter a"
+            MsgText = MsgText & " custom loss coefficient select the User Specified type orifice."
+            MsgBox(MsgText, MsgBoxStyle.Exclamation, AFTAppName)
+            eventArgs.KeyChar = Chr(0)
+            eventArgs.Handled = True
+        End If
+    End Sub
+
 End Class

@@ -97,6 +97,8 @@ Public Class RENVEVIATableLayout
                 Dim Total As Integer = mControlBorder
                 For r As Integer = 0 To RowCount - 1
                     Dim Used As Boolean = False
+                    ' A row is one cell high, or as high as a control that may be taller (a list).
+                    Dim Cell As Integer = mCellHeight + mControlBorder
                     For c As Integer = 0 To ColumnCount - 1
                         Dim ctl As Control = GetControlFromPosition(c, r)
                         If ctl Is Nothing Then Continue For
@@ -104,8 +106,9 @@ Public Class RENVEVIATableLayout
                         ctl.Padding = New Padding(mControlPadding, 0, mControlPadding, 0)
                         ctl.BackColor = If(c = 0, mColorLeft, mColorRight)
                         If ctl.Visible Then Used = True
+                        If ctl.Visible AndAlso ctl.MaximumSize.Height > Cell Then Cell = ctl.MaximumSize.Height + mControlBorder
                     Next
-                    Dim h As Single = If(Used, mCellHeight + mControlBorder, 0)
+                    Dim h As Single = If(Used, Cell, 0)
                     If r < RowStyles.Count Then
                         RowStyles(r).SizeType = SizeType.Absolute
                         RowStyles(r).Height = h

@@ -292,20 +292,35 @@ Friend Class SelectScenario_Form
     End Sub
 
     Private Sub BTN_SelectData_All_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTN_SelectData_All.Click
-        ' -1 selects all, 0 clears, and 1 inverts, matching the buttons that call GridSelect.
-        CommonControls.GridSelect(-1, GRD_SelectScenarios, True)
+        ' -1 selects all, 0 clears, and 1 inverts, as GridSelect takes them.
+        GridSelect(-1)
         UpdateSelectedCount()
     End Sub
     Private Sub BTN_SelectData_None_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTN_SelectData_None.Click
-        CommonControls.GridSelect(0, GRD_SelectScenarios, True)
+        GridSelect(0)
         If DisableCurrent Then SelectCurrentScenario()
         UpdateSelectedCount()
     End Sub
 
     Private Sub BTN_SelectData_Invert_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTN_SelectData_Invert.Click
-        CommonControls.GridSelect(1, GRD_SelectScenarios, True)
+        GridSelect(1)
         If DisableCurrent Then SelectCurrentScenario()
         UpdateSelectedCount()
+    End Sub
+
+    ' CommonControls.GridSelect for this grid, whose check boxes are in column 0 (GridSelect's
+    ' are in column 1).
+    Private Sub GridSelect(ByVal Setting As Integer)
+        Dim Row As Integer
+        With GRD_SelectScenarios
+            For Row = .FixedRows To .Rows - 1
+                Select Case Setting
+                    Case -1 : .Cell(flexcpChecked, Row, 0) = flexChecked
+                    Case 0 : .Cell(flexcpChecked, Row, 0) = flexUnchecked
+                    Case 1 : .Cell(flexcpChecked, Row, 0) = IIf(.Cell(flexcpChecked, Row, 0) = flexChecked, flexUnchecked, flexChecked)
+                End Select
+            Next Row
+        End With
     End Sub
 
     Private Sub SelectScenarioForm_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize

@@ -208,7 +208,7 @@ Partial Public Class SizingCostAssignmentsUC
             Select Case LocalObjectType
                 Case sizecostTypeEnum.sizecostPipes
                     .MergeRow(0) = True
-                    CellRangeObj = GRD_SizeCostAssignments.GetCellRange(0, grdcolIndidual, 0, grdcolStartGroupNames + n - 1)
+                    CellRangeObj = GRD_SizeCostAssignments.GetCellRange(0, grdcolIndidual, 0, grdcolIndidual + n)
                     CellRangeObj.Data = "Pipe Grouping"
 
                     .MergeCol(grdcolIndidual) = True

@@ -1,4 +1,4 @@
-' Stand-in for DevExpress.XtraBars.Docking2010: DocumentManager and TabbedView show documents as tab pages; WindowsUIButtonPanel as a row of buttons.
+' Stand-in for DevExpress.XtraBars.Docking2010: DocumentManager and TabbedView show documents as tab pages; WindowsUIButtonPanel as a row of buttons raising ButtonChecked/ButtonUnchecked when a button's Checked changes.
 Imports System.ComponentModel
 Imports DevExpress.Utils
 Imports DevExpress.Utils.Menu
@@ -19,12 +19,14 @@ Namespace DevExpress.XtraBars.Docking2010
         Implements IBaseButton
 
         Public Sub New()
+            Properties = New WindowsUIButtonProperties(Me)
         End Sub
 
         Public Sub New(caption As String, image As Image, imageIndex As Integer, imageLocation As ImageLocation, style As ButtonStyle,
                        toolTip As String, useCaption As Boolean, width As Integer, enabled As Boolean, superTip As SuperToolTip,
                        useImage As Boolean, checked As Boolean, visible As Boolean, tag As Object, groupIndex As Object,
                        imageToTextIndent As Integer, isSeparator As Boolean, isLeft As Boolean)
+            Me.New()
             Properties.Caption = caption
             Properties.Image = image
             Properties.ToolTip = toolTip
@@ -35,8 +37,14 @@ Namespace DevExpress.XtraBars.Docking2010
             Me.Style = style
         End Sub
 
-        Public ReadOnly Property Properties As New BaseButtonProperties Implements IBaseButton.Properties
+        Public ReadOnly Property Properties As WindowsUIButtonProperties
         Public Property Style As ButtonStyle
+
+        Private ReadOnly Property BaseProperties As BaseButtonProperties Implements IBaseButton.Properties
+            Get
+                Return Properties
+            End Get
+        End Property
 
         Public Property Caption As String
             Get
@@ -69,6 +77,37 @@ Namespace DevExpress.XtraBars.Docking2010
             Get
                 Return Properties.Checked
             End Get
+        End Property
+    End Class
+
+    ''' <summary>A button's properties; a change of Checked or Caption goes to the button's panel.</summary>
+    Public Class WindowsUIButtonProperties
+        Inherits BaseButtonProperties
+        Private ReadOnly mButton As WindowsUIButton
+        Friend Panel As WindowsUIButtonPanel
+        Friend Sub New(button As WindowsUIButton)
+            mButton = button
+        End Sub
+
+        Public Shadows Property Checked As Boolean
+            Get
+                Return MyBase.Checked
+            End Get
+            Set(value As Boolean)
+                If MyBase.Checked = value Then Return
+                MyBase.Checked = value
+                If Panel IsNot Nothing Then Panel.OnButtonChanged(mButton, True)
+            End Set
+        End Property
+
+        Public Shadows Property Caption As String
+            Get
+                Return MyBase.Caption
+            End Get
+            Set(value As String)
+                MyBase.Caption = value
+                If Panel IsNot Nothing Then Panel.OnButtonChanged(mButton, False)
+            End Set
         End Property
     End Class
 
@@ -123,6 +162,7 @@ Namespace DevExpress.XtraBars.Docking2010
                                             .Margin = New Padding(ButtonInterval \ 2), .Tag = b, .FlatStyle = FlatStyle.Flat}
                 c.Checked = b.Properties.Checked
                 c.Enabled = b.Properties.Enabled
+                If wb IsNot Nothing Then wb.Properties.Panel = Me
                 Dim target = b
                 AddHandler c.Click, Sub(s, e) OnButtonClick(target, CType(s, CheckBox))
                 Controls.Add(c)
@@ -133,19 +173,28 @@ Namespace DevExpress.XtraBars.Docking2010
         Private Sub OnButtonClick(b As IBaseButton, c As CheckBox)
             Dim wb = TryCast(b, WindowsUIButton)
             If wb IsNot Nothing AndAlso wb.Style = ButtonStyle.CheckButton Then
-                For Each other As CheckBox In Controls
-                    If other IsNot c Then
-                        CType(other.Tag, IBaseButton).Properties.Checked = False
-                        other.Checked = False
-                    End If
-                Next
-                b.Properties.Checked = True
-                c.Checked = True
-                RaiseEvent ButtonChecked(Me, New ButtonEventArgs(b))
+                ' A click toggles the check; the change raises ButtonChecked or ButtonUnchecked.
+                wb.Properties.Checked = c.Checked
             Else
                 c.Checked = False
             End If
             RaiseEvent ButtonClick(Me, New ButtonEventArgs(b))
+        End Sub
+
+        ''' <summary>Shows a button's new caption or check; a change of check raises ButtonChecked or ButtonUnchecked.</summary>
+        Friend Sub OnButtonChanged(b As WindowsUIButton, checkedChanged As Boolean)
+            For Each c As CheckBox In Controls
+                If c.Tag Is b Then
+                    c.Text = b.Properties.Caption
+                    c.Checked = b.Properties.Checked
+                End If
+            Next
+            If Not checkedChanged Then Return
+            If b.Properties.Checked Then
+                RaiseEvent ButtonChecked(Me, New ButtonEventArgs(b))
+            Else
+                RaiseEvent ButtonUnchecked(Me, New ButtonEventArgs(b))
+            End If
         End Sub
     End Class
 

@@ -212,6 +212,17 @@ Namespace DevExpress.XtraEditors.Repository
         Public Property ShowHeader As Boolean = True
         Public Property ShowLines As Boolean = True
 
+        ' The DisplayMember text of the DataSource row whose ValueMember matches; "" when none does.
+        Friend Overrides Function GetDisplayText(value As Object) As String
+            Dim t As System.Data.DataTable = TryCast(DataSource, System.Data.DataTable)
+            If t Is Nothing OrElse DisplayMember = "" OrElse ValueMember = "" Then Return MyBase.GetDisplayText(value)
+            If value Is Nothing OrElse value Is DBNull.Value Then Return ""
+            For Each r As System.Data.DataRow In t.Rows
+                If r(ValueMember) IsNot DBNull.Value AndAlso r(ValueMember).ToString() = value.ToString() Then Return r(DisplayMember).ToString()
+            Next
+            Return ""
+        End Function
+
         Friend Overrides Function CreateEditor() As Control
             Dim c As New ComboBox With {.DropDownStyle = ComboBoxStyle.DropDownList, .DisplayMember = DisplayMember, .ValueMember = ValueMember}
             If DataSource IsNot Nothing Then c.DataSource = DataSource

@@ -53,4 +53,31 @@ Public Class JunctionFormsTests
         Assert.Empty(Dialogs.Messages)
     End Sub
 
+    <Fact>
+    Public Sub OrificeWindowLossModelSwitchesLayoutAndOkStoresK()
+        BuildTwoPressureModel()
+        Dim Api As New AFTAPI.AFTAPIService
+        Assert.Equal("", Api.AFTAPIAddJctByCoords(JunctionTypeEnum.ORIFICE, 3, 700, 100))
+        Dim J As Integer = JctIndexFromTag(3)
+        Dim CurveShown, CurveHiddenUnderK As Boolean
+        Dim KCaption As String = Nothing
+        Dialogs.Answer(Of OrificeForm)(Sub(f)
+                                           f.OPT_Loss_ResistanceCurve.Checked = True
+                                           CurveShown = f.TAB_Curve.Visible
+                                           f.OPT_Loss_KConstant.Checked = True
+                                           CurveHiddenUnderK = Not f.TAB_Curve.Visible
+                                           KCaption = f.LBL_Loss.Text
+                                           f.OPT_OrificeType_User.Checked = True
+                                           f.TXT_Loss.Text = "2.5"
+                                           f.BTN_OK.PerformClick()
+                                       End Sub)
+        OpenJunctionWindow(J)
+        Assert.True(CurveShown)
+        Assert.True(CurveHiddenUnderK)
+        Assert.Equal("&K:", KCaption)
+        Assert.Empty(Dialogs.Messages)
+        Assert.Equal(1, JctObj(J).JOrifice.LossType)
+        Assert.Equal(2.5!, JctObj(J).JOrifice.LossValueUser)
+    End Sub
+
 End Class

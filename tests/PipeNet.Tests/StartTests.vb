@@ -16,8 +16,9 @@ Public Class StartTests
     ''' [SEARCH PATHS] entry in Control.aft would place them.
     ''' </summary>
     Friend Shared Sub StartBehindLicenceCheck()
-        ' The program makes its scenario panel once, and the last test's main window took it along.
+        ' The program makes its scenario and sizing panels once, and the last test's main window took them along.
         If FORMMDIControls.IsDisposed Then FORMMDIControls = New MDIControls
+        If FORMSizingPanel.IsDisposed Then FORMSizingPanel = New SizingConfigPanelForm
         Using Splash As New StartForm
             GeneralDebugFlag = gendebugEnum.gendebugNone
             EXE_Mode = True

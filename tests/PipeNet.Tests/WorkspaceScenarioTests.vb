@@ -66,6 +66,35 @@ Public Class WorkspaceScenarioTests
         Assert.Equal(1, Dialogs.Messages.Count)
     End Sub
 
+    ' A child scenario of a model with a pipe: a pipe value changed in the child stays in the
+    ' child, and loading the base and then the child keeps the pipe's data, with no message.
+    <Fact>
+    Public Sub ChildScenarioKeepsPipeData()
+        BuildTwoPressureModel()
+        SystemData.ProjectFluid(1).FluidType = FluidTypeEnum.FluidTypeArrowSingle
+        FORMMDI.MNU_ViewScenarioManager()
+        Dim Manager As ScenarioMgrControl = FORMMDI.ScenarioMgrControl1
+        Dim Tree As TreeView = Manager.TVW_Scenarios
+        Tree.SelectedNode = Tree.Nodes(0)
+        Dialogs.Answer(Of NameForm)(Sub(f)
+                                         f.TXT_Name.Text = "Child"
+                                         f.BTN_OK.PerformClick()
+                                     End Sub)
+        Click(Manager, Manager.tsb_CreateChild)
+        Assert.EndsWith("Child", ScenarioMgr.CurrentPathName)
+        PipeObj(1).ID = 0.07
+
+        Tree.SelectedNode = Tree.Nodes(0)
+        Manager.LoadSelectedScenario(Tree, True)
+        Assert.Equal(0.05, PipeObj(1).ID, 6)
+        Tree.SelectedNode = Tree.Nodes(0).Nodes(0)
+        Manager.LoadSelectedScenario(Tree, True)
+        Assert.Equal(0.07, PipeObj(1).ID, 6)
+        Assert.Equal(1000.0!, PipeObj(1).LengthTotal)
+        Assert.Equal(JctIndexFromTag(1), PipeObj(1).UpstreamJctIndex)
+        Assert.Empty(Dialogs.Messages)
+    End Sub
+
     ' A click on one of the scenario manager's commands, as its command holder passes it on.
     Private Shared Sub Click(ByVal Manager As ScenarioMgrControl, ByVal Command As C1.Win.C1Command.C1Command)
         GetType(ScenarioMgrControl).GetMethod("Command_ItemClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Manager, New Object() {Command, New C1.Win.C1Command.ClickEventArgs(New C1.Win.C1Command.C1CommandLink(Command))})
