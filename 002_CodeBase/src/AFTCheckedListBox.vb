@@ -17,6 +17,13 @@ Friend Class AFTCheckedListBox
 
     Private BindStarted As Boolean = False
 
+    ' Mono leaves the top item past the last one when the box was filled while too small to show
+    ' one; it is put back when the box grows.
+    Protected Overrides Sub OnSizeChanged(ByVal e As EventArgs)
+        MyBase.OnSizeChanged(e)
+        If Items.Count > 0 AndAlso TopIndex >= Items.Count Then TopIndex = 0
+    End Sub
+
     Friend Sub BindEnd() Implements AFTListControl.BindEnd
         DataSource = mAFTList
     End Sub

@@ -52,4 +52,22 @@ Public Class GraphOutputTests
         End With
     End Sub
 
+    <Fact>
+    Public Sub ProfileGraphOfAPipeFromTheGraphPanel()
+        BuildTwoPressureModel()
+        FORMMDI.MNU_AnalysisRun()
+        FORMMDI.SetActiveForm(FormGraphTabber)
+        FORMMDIControls.tabTop.SelectedTabPage = FORMMDIControls.tbGraphList
+        With FORMGraphData
+            .tab_Specs.SelectedTabPage = .tab_Profile
+            .chklst_ProfilePipes.SetItemChecked(0, True)
+            ' The parameter tree starts with one ticked graph, of static pressure.
+            Assert.True(.tvw_ProfileParameters.tvw_Params.Nodes(0).Checked)
+            .btn_Apply.PerformClick()
+            Assert.Equal("", .lbl_Error.Text)
+        End With
+        Assert.Empty(Dialogs.Messages)
+        Assert.NotEmpty(FORMGraph.GRA_Data.Series)
+    End Sub
+
 End Class
