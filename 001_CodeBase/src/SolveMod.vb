@@ -1077,6 +1077,8 @@ Module SolveMod
 
             With PipeObj(p)
                 .OutputFlowPipe = PipeResults(p).Mdot
+                ' One computation section: its two stations are the pipe's ends.
+                .NumCompSections = 1
                 .OutputPressureStag(1) = PipeResults(p).PStag1
                 .OutputPressureStag(2) = PipeResults(p).PStag2
                 .OutputPressureStatic(1) = PipeResults(p).PStatic1

@@ -1006,8 +1006,8 @@ Friend Class cGraphTransient
     ''' <summary>
     ''' Station n (0 to NumCompSections) of a pipe. The stations split the pipe into equal
     ''' sections, so X is n sections' length from the pipe's start. This program's steady solver
-    ''' keeps results at the pipe ends only, not at internal stations, so every result here is NaN
-    ''' (no value): the profile shows a gap between a pipe's inlet and outlet values.
+    ''' keeps results at the pipe ends only (one section): station 0 is the inlet and the last
+    ''' station the outlet, in the solver's units; what it doesn't keep is NaN (no value).
     ''' </summary>
     Private ReadOnly Property InternalPipeResults(ByVal PipeIndex As Integer, ByVal n As Long) As InternalPipeStation
         Get
@@ -1023,6 +1023,17 @@ Friend Class cGraphTransient
                 .ReNum = Single.NaN : .A = Single.NaN : .cp = Single.NaN
                 .T_o = Single.NaN : .T = Single.NaN : .V = Single.NaN : .mu = Single.NaN : .Q = Single.NaN
                 .wallTemp = Single.NaN : .OuterSurfTemp = Single.NaN
+                If PipeIndex <= SolveMod.PipeResults.GetUpperBound(0) AndAlso (n = 0 Or n = GlobalMod.PipeObj(PipeIndex).NumCompSections) Then
+                    Dim R As SolveMod.PipeResultInfo = SolveMod.PipeResults(PipeIndex)
+                    If n = 0 Then
+                        .Po = CSng(R.PStag1) : .p = CSng(R.PStatic1) : .T_o = CSng(R.TStag1) : .T = CSng(R.TStatic1)
+                        .rho = CSng(R.Rho1) : .V = CSng(R.Vel1) : .M = CSng(R.Mach1) : .A = CSng(R.Sonic1)
+                    Else
+                        .Po = CSng(R.PStag2) : .p = CSng(R.PStatic2) : .T_o = CSng(R.TStag2) : .T = CSng(R.TStatic2)
+                        .rho = CSng(R.Rho2) : .V = CSng(R.Vel2) : .M = CSng(R.Mach2) : .A = CSng(R.Sonic2)
+                    End If
+                    .ReNum = CSng(R.Re) : .F = CSng(R.Ff)
+                End If
             End With
             Return Station
         End Get

@@ -67,7 +67,11 @@ Public Class GraphOutputTests
             Assert.Equal("", .lbl_Error.Text)
         End With
         Assert.Empty(Dialogs.Messages)
-        Assert.NotEmpty(FORMGraph.GRA_Data.Series)
+        ' Static pressure from the inlet (14.8 psia) to the outlet (14.7 psia) along the 1000 ft pipe.
+        Dim Points As New List(Of DevExpress.XtraCharts.SeriesPoint)(FORMGraph.GRA_Data.Series(0).Points.Cast(Of DevExpress.XtraCharts.SeriesPoint)())
+        Assert.InRange(Points.First().Values(0), 14.79, 14.81)
+        Assert.InRange(Points.Last().Values(0), 14.69, 14.71)
+        Assert.Equal(1000.0, Points.Last().NumericalArgument, 1)
     End Sub
 
 End Class
