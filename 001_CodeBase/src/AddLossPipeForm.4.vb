@@ -177,6 +177,13 @@ Partial Friend Class AddLossPipeForm
     End Sub
 
     ''' <summary>
+    ''' The grids of the fitting categories, one a tab.
+    ''' </summary>
+    Private Function CategoryGrids() As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic()
+        Return New C1.Win.C1FlexGrid.Classic.C1FlexGridClassic() {GRD_AddLoss_Bends, GRD_AddLoss_Valves, GRD_AddLoss_CheckValves, GRD_AddLoss_Orifices, GRD_AddLoss_EntranceExits, GRD_AddLoss_Others, GRD_AddLoss_Flanges}
+    End Function
+
+    ''' <summary>
     ''' Clears all loss information: the counts and K values of every category grid, the area
     ''' change and summary lists, the additional loss, and the category totals with their labels.
     ''' </summary>
@@ -186,7 +193,7 @@ Partial Friend Class AddLossPipeForm
 
         If EXE_Mode Then On Error Resume Next
 
-        For Each Grid In New C1.Win.C1FlexGrid.Classic.C1FlexGridClassic() {GRD_AddLoss_Bends, GRD_AddLoss_Valves, GRD_AddLoss_CheckValves, GRD_AddLoss_Orifices, GRD_AddLoss_EntranceExits, GRD_AddLoss_Others, GRD_AddLoss_Flanges}
+        For Each Grid In CategoryGrids()
             If Grid.Rows > 1 Then
                 Grid.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpText, 1, 1, Grid.Rows - 1, 2) = ""
             End If

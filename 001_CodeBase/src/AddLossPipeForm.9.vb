@@ -1025,7 +1025,7 @@ Partial Friend Class AddLossPipeForm
 
         If EXE_Mode Then On Error Resume Next
 
-        For Each Grid In New C1.Win.C1FlexGrid.Classic.C1FlexGridClassic() {GRD_AddLoss_Bends, GRD_AddLoss_Valves, GRD_AddLoss_CheckValves, GRD_AddLoss_Orifices, GRD_AddLoss_EntranceExits, GRD_AddLoss_Others, GRD_AddLoss_Flanges}
+        For Each Grid In CategoryGrids()
             For r = 1 To Grid.Rows - 1
                 If Strings.Left(CStr(Grid.get_RowData(r)), 1) = "i" Then
                     IDNumber = CInteger(RightX(Grid.get_RowData(r), 1), False)
@@ -1049,7 +1049,7 @@ Partial Friend Class AddLossPipeForm
 
         Read_INI_FittingAndLossesFavorites(1)
 
-        For Each Grid In New C1.Win.C1FlexGrid.Classic.C1FlexGridClassic() {GRD_AddLoss_Bends, GRD_AddLoss_Valves, GRD_AddLoss_CheckValves, GRD_AddLoss_Orifices, GRD_AddLoss_EntranceExits, GRD_AddLoss_Others, GRD_AddLoss_Flanges}
+        For Each Grid In CategoryGrids()
             For r = 1 To Grid.Rows - 1
                 If Strings.Left(CStr(Grid.get_RowData(r)), 1) = "i" Then
                     IDNumber = CInteger(RightX(Grid.get_RowData(r), 1), False)

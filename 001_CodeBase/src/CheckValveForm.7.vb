@@ -517,21 +517,15 @@ Partial Friend Class CheckValveForm
 
 	End Sub
 
-	Private Sub OPT_Loss_Cv_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OPT_Loss_Cv.CheckedChanged
+	''' <summary>
+	''' The valve coefficient layout of the Cv and Kv loss models: the coefficient's caption, the xt, FL,
+	''' FD and ID entries shown, and the multiplier headers named for the coefficient.
+	''' </summary>
+	Private Sub ArrangeCoefficientLayout(ByVal LossCaption As String, ByVal Coefficient As String)
 		If EXE_Mode Then On Error Resume Next
-		If LoadFlag Then
-		Else
-			ChkCustomVal(CMB_CustomList)
-		End If
-		' The curve fit is reset to polynomial only on a user change, never during load.
-		If LoadFlag Then
-		Else
-			FormJctObj.SpecificJunctionType.CurveFitType = curvefittypeEnums.curvefittypePolynomial
-		End If
-		
 		LossControlArrangement(Me, 0)
 		
-		LBL_Loss.Text = "C&v:"
+		LBL_Loss.Text = LossCaption
 		LBL_xt.Visible = True
 		TXT_xt.Visible = True
 		BTN_CVInfo.Enabled = True
@@ -567,13 +561,28 @@ Partial Friend Class CheckValveForm
 			TAB_Curve.Visible = False
 		End If
 		
-		Call SpecWindowLoadMultiplierHeaders(Me, True, "Cv", True, False, False, 0)
+		Call SpecWindowLoadMultiplierHeaders(Me, True, Coefficient, True, False, False, 0)
 		
 		If TXT_Loss.Enabled And TXT_Loss.Visible Then TXT_Loss.Focus()
 		
 		Call LoadTransientGridHeaders()
 		Call SizeGridGeneric(GRD_Constants, 10, 0, False, False)
 		If HighlightOn = -1 Then Call ToggleHighlightTwice()
+	End Sub
+
+	Private Sub OPT_Loss_Cv_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OPT_Loss_Cv.CheckedChanged
+		If EXE_Mode Then On Error Resume Next
+		If LoadFlag Then
+		Else
+			ChkCustomVal(CMB_CustomList)
+		End If
+		' The curve fit is reset to polynomial only on a user change, never during load.
+		If LoadFlag Then
+		Else
+			FormJctObj.SpecificJunctionType.CurveFitType = curvefittypeEnums.curvefittypePolynomial
+		End If
+		
+		ArrangeCoefficientLayout("C&v:", "Cv")
 	End Sub
 
 	''' <summary>
@@ -587,48 +596,7 @@ Partial Friend Class CheckValveForm
 			FormJctObj.SpecificJunctionType.CurveFitType = curvefittypeEnums.curvefittypePolynomial
 		End If
 		
-		LossControlArrangement(Me, 0)
-		
-		LBL_Loss.Text = "K&v:"
-		LBL_xt.Visible = True
-		TXT_xt.Visible = True
-		BTN_CVInfo.Enabled = True
-		BTN_FLInfo.Visible = True
-		BTN_FDInfo.Visible = True
-		BTN_IDInfo.Visible = True
-		BTN_CVGuide.Visible = True
-		LBL_FD.Visible = True
-		LBL_FDOptional.Visible = True
-		TXT_FD.Visible = True
-		LBL_FL.Visible = True
-		LBL_FLOptional.Visible = True
-		TXT_FL.Visible = True
-		LBL_ID.Visible = True
-		LBL_IDOptional.Visible = True
-		TXT_ID.Visible = True
-		CMB_IDUnits.Visible = True
-		
-		EnableControlsInContainer(Me, FRM_RestrictedArea, False, False, True)
-		
-		If TXT_Loss.Text = "0" Then
-			TXT_Loss.Text = ""
-		End If
-		
-		If IsAutomatedSizingUsedAny() Then
-			TAB_Curve.SelectedIndex = 0
-			TAB_Curve_Graph.TabVisible = False
-			TAB_Parameters.TabVisible = False
-		Else
-			TAB_Curve.Visible = False
-		End If
-		
-		Call SpecWindowLoadMultiplierHeaders(Me, True, "Kv", True, False, False, 0)
-		
-		If TXT_Loss.Enabled And TXT_Loss.Visible Then TXT_Loss.Focus()
-		
-		Call LoadTransientGridHeaders()
-		Call SizeGridGeneric(GRD_Constants, 10, 0, False, False)
-		If HighlightOn = -1 Then Call ToggleHighlightTwice()
+		ArrangeCoefficientLayout("K&v:", "Kv")
 	End Sub
 	
 	''' <summary>
