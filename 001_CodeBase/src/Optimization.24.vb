@@ -463,6 +463,25 @@ Partial Module Optimization
     End Sub
 
     ''' <summary>
+    ''' Hands the optimiser the constraints of the solution just found: for sizing, each constraint's
+    ''' distance from its limit as CalcConstraintValue_Arrow gives it (above zero is past the limit);
+    ''' for goal seek by relaxed goal strings, the goal bands around beta.
+    ''' </summary>
+    Public Sub UpdateConstraintValues()
+        Dim n, Status As Integer
+        Dim Value As Double
+
+        If OptimizationUse = OptimizationUseEnum.OptimizationUseGSC Then
+            If GoalSeekMethod = GoalSeekMethodEnum.GoalSeekMethodRelaxedGoalStrings Then Call UpdateGSCBetaMethodConstraints()
+            Exit Sub
+        End If
+        For n = 1 To NumConstraints
+            CalcConstraintValue_Arrow(ConstraintType(n), ConstraintPointer(n), ConstraintInputValues(n), ConstraintInputUserUnits(n), True, 0, "", Value, Status)
+            ConstraintValue(n) = Value
+        Next n
+    End Sub
+
+    ''' <summary>
     ''' The Goal Seek and Control list of the model data window: the variables and goals, how many
     ''' of each are applied, and whether they pass their checks (the mark the main menu shows).
     ''' </summary>

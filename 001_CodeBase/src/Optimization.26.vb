@@ -122,7 +122,7 @@ Partial Module Optimization
     ''' <summary>The mass per foot (lbm/ft) of the pipe's unique pipe (material, size, type), 0 when it has none.</summary>
     Private Function PipeUnitMass(ByVal PipeIndex As Integer) As Single
         Dim UIndex As Integer = PipeObj(PipeIndex).UniquePipeIndex
-        If UIndex < 1 Or UIndex > COMPDATA.UniquePipeSet.NumUniquePipes Then Return 0
+        If UIndex < 1 OrElse UIndex > COMPDATA.UniquePipeSet.NumUniquePipes Then Return 0
         Return COMPDATA.UniquePipeSet.Item(UIndex).LbmMassPerFt
     End Function
 

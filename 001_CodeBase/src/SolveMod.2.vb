@@ -547,8 +547,8 @@ Partial Module SolveMod
 
     ''' <summary>
     ''' Sizing results of the pipes ObjIndex(1..NumObjs) into Values(1..) for the sizing output
-    ''' parameter ParamID. This version's solver runs no automatic sizing (the optimiser's
-    ''' native library is not available here), so there are no sizing results and each value is 0.
+    ''' parameter ParamID, for the transient output file. The solver keeps no values for these
+    ''' parameters (a sizing run leaves its sizes in the pipes themselves), so each value is 0.
     ''' </summary>
     Public Sub GetPipeOptOutputVars(ByVal NumObjs As Integer, ByRef ObjIndex() As Integer, ByRef Values() As Double, ByVal ParamID As Integer)
         If Values Is Nothing OrElse Values.GetUpperBound(0) < NumObjs Then ReDim Preserve Values(NumObjs)

@@ -214,7 +214,11 @@ Module SolveMod
             If Not BuildNetwork(Msg) Then
                 SolverError = SolverErrorEnum.NETWORK_ERROR
             Else
-                Call SolveNetwork(ShowProgress)
+                If IsDesignSearchRun(RunType) Then
+                    Call SolveDesignSearch(ShowProgress)
+                Else
+                    Call SolveNetwork(ShowProgress)
+                End If
                 If SolverError = SolverErrorEnum.NO_ERRORS Then
                     Call StoreResults()
                 ElseIf SolverError = SolverErrorEnum.NETWORK_ERROR Then
@@ -260,6 +264,85 @@ Module SolveMod
                 End If
         End Select
 
+    End Sub
+
+    ''' <summary>
+    ''' True when this run sizes pipes (automatic sizing in use at the iterate or discrete level) or
+    ''' seeks goals (goal seek in use), and sets the optimiser's use to match; graph runs only solve.
+    ''' </summary>
+    Private Function IsDesignSearchRun(ByVal RunType As runsolverEnum) As Boolean
+        If RunType = runsolverEnum.runsolverGraph Then Return False
+        If IsAutomatedSizingUsedAny() AndAlso OptimizationData.OptimizeLevel >= OptimizeLevelEnum.optlevIterate Then
+            OptimizationUse = OptimizationUseEnum.OptimizationUseOptimize
+            Return True
+        End If
+        If FORMMDI IsNot Nothing AndAlso FORMMDI.gscAccess = gscAccessEnum.gscAccessUse Then
+            OptimizationUse = OptimizationUseEnum.OptimizationUseGSC
+            Return True
+        End If
+        Return False
+    End Function
+
+    ''' <summary>
+    ''' Automatic sizing or goal seek. The model is solved as it stands, the optimiser is set up
+    ''' from it (InitializeDOT), then it proposes design variable values (OptimizeContinuous, and
+    ''' OptimizeDiscrete for discrete sizes) that are applied, solved and handed back with their
+    ''' constraints and objective until it stops; the network is then solved at the best values
+    ''' it returned.
+    ''' </summary>
+    Private Sub SolveDesignSearch(ByVal ShowProgress As Boolean)
+        Dim Info As Integer
+        Dim GetGradient As Boolean
+
+        Call SolveNetwork(ShowProgress)
+        If SolverError <> SolverErrorEnum.NO_ERRORS Then Exit Sub
+        Call StoreResults()
+        Call InitializeDOT()
+        If GetNumDesignVariables() = 0 Then Exit Sub
+
+        Info = 0
+        Do
+            Call OptimizeContinuous(Info, GetGradient)
+            If Info = 0 Or CancelRequested Then Exit Do
+            Call EvaluateDesign(ShowProgress, GetFunctionCalls() <= 1)
+        Loop
+        If OptimizationUse = OptimizationUseEnum.OptimizationUseOptimize And OptimizationData.OptimizeLevel = optlevelEnum.optlevelDiscrete Then
+            Call InitializeDOC()
+            Info = 0
+            GetGradient = False
+            Do While Not CancelRequested
+                Call OptimizeDiscrete(Info, GetGradient)
+                If Info = 0 Then Exit Do
+                Call EvaluateDesign(ShowProgress, False)
+            Loop
+        End If
+
+        Call EvaluateDesign(ShowProgress, False)
+        If OptimizationUse = OptimizationUseEnum.OptimizationUseOptimize Then Call TransferContinuousDataToPipes()
+        If CancelRequested Then SolverError = SolverErrorEnum.CANCEL_SOLVER
+    End Sub
+
+    ''' <summary>
+    ''' One evaluation for the optimiser: the design variables are put in the model, the network is
+    ''' solved, and the constraints and objective of that solution are set (a solution that fails
+    ''' gets the objective the optimiser discards).
+    ''' </summary>
+    Private Sub EvaluateDesign(ByVal ShowProgress As Boolean, ByVal SetObjectiveScale As Boolean)
+        Dim Msg As String = ""
+
+        Call UpdateDesignVariables()
+        SolverError = SolverErrorEnum.NO_ERRORS
+        If BuildNetwork(Msg) Then
+            Call SolveNetwork(ShowProgress)
+        Else
+            SolverError = SolverErrorEnum.NETWORK_ERROR
+        End If
+        SolverFailed = If(SolverError = SolverErrorEnum.NO_ERRORS, 0, 1)
+        If SolverFailed = 0 Then
+            Call StoreResults()
+            Call UpdateConstraintValues()
+        End If
+        Call UpdateObjectiveFunction(SetObjectiveScale)
     End Sub
 
     ''' <summary>Asks the running solution to stop after the current iteration.</summary>

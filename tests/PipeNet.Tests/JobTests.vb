@@ -53,6 +53,42 @@ Public Class JobTests
     End Sub
 
     <Fact>
+    Public Sub SizingRunFindsTheDiameterThatCarriesTheHandFlow()
+        BuildTwoPressureModel()
+        PipeObj(1).ID = 0.1
+        ' Automatic sizing is a licensed module: the test starts behind its check. The pipe is sized
+        ' for the least flow volume between 0.02 and 0.2 ft with at least the hand flow of a 0.05 ft
+        ' pipe (laminar: the flow grows as D^4, so no smaller pipe carries it).
+        FORMMDI.APS_ANS_SizingMode = aps_ans_sizingmodeEnum.aps_ans_sizingmodeNetwork
+        With OptimizationData
+            .OptimizeLevel = OptimizeLevelEnum.optlevIterate
+            .ObjectiveCategory = optobjCategoryEnum.optobjCatEngineering
+            .NumObjectiveCostTypes = 1
+            ReDim .ObjectiveCostType(1)
+            .ObjectiveCostType(1) = optobjCostTypeEnum.optobjCostTypeFlowVolume
+        End With
+        ReDim PipeSizeRange(1)
+        NumberOfProjectPipeSizeRanges = 1
+        With PipeSizeRange(1)
+            .Name = "Range"
+            .DiameterVariation = 1
+            .NumDiscreteSizes = 2
+            ReDim .DiscreteSizeList(2)
+            .DiscreteSizeList(1).TrueDiameter = 0.02
+            .DiscreteSizeList(2).TrueDiameter = 0.2
+        End With
+        PipeConstraints.ConstraintSet(PipeConstraints.CreateConstraintSet("Flow")).AddConstraintParam(CConstraintManager.pipeconstEnums.CNPIPE_MIN_MFLOW, "", CSng(HandMassFlow), "lbm/sec")
+        PipeObj(1).OptimizeFlag = optlevelEnum.optlevelDiscrete
+        PipeObj(1).PipeSizeRangeName = "Range"
+        PipeObj(1).AddConstraint("Flow")
+        SetOptControlStatus()
+        FORMMDI.MNU_AnalysisRun()
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(PipeObj(1).IDFeet(diaChangeEnum.diaSolver), 0.0495, 0.0505)
+        Assert.InRange(PipeResults(1).Mdot, HandMassFlow, HandMassFlow * 1.01)
+    End Sub
+
+    <Fact>
     Public Sub SampleModelRunsWithMassBalanceAtEveryJunction()
         ' The sample model ships beside the program.
         Dialogs.AnswerFile(IO.Path.Combine(IO.Path.GetDirectoryName(GetType(MDI_Form).Assembly.Location), "Sample.aro"))
