@@ -850,9 +850,24 @@ Friend Class CJctPressureKnown
     Public Sub TransferSolverValuesToUser(ByRef solverValueType As solverValueTypeEnum, Optional ByRef GSCParameter As Integer = 0, Optional ByRef ResetFlag As Boolean = False)
     End Sub
 
+    ''' <summary>
+    ''' A goal seek variable's solver value (GSCParameter 0 the pressure, 2 the temperature) in the
+    ''' junction's own units, as the tank gives its own.
+    ''' </summary>
     Public Function GetSolverValueInUserUnits(ByRef solverValueType As solverValueTypeEnum, Optional ByRef GSCParameter As Integer = 0, Optional ByRef ReturnUnits As String = "", Optional ByRef SolverValue As Single = 0) As Single
         ReturnUnits = ""
         GetSolverValueInUserUnits = 0
+        If solverValueType <> solverValueTypeEnum.solverValueTypeGSC Then Exit Function
+        Select Case GSCParameter
+            Case 0
+                SolverValue = PressureSolver
+                GetSolverValueInUserUnits = UNITS.ConvertPressure(SolverValue, "", PressureUnits, GetPAmbientAt(PressureAmbientLocationEnum.UseElevation, 0, 0, JctObj(ParentJctIndex).JctElevation(1), 0))
+                ReturnUnits = PressureUnits
+            Case 2
+                SolverValue = TemperatureSolver
+                GetSolverValueInUserUnits = ConvertTemperature(SolverValue, "", TemperatureUnits)
+                ReturnUnits = TemperatureUnits
+        End Select
     End Function
 
     Public Sub New()

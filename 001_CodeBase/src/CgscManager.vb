@@ -46,6 +46,7 @@ Friend Class CgscManager
         If Not GSCManager.CheckVariablesAndGoals(ErrString) Then GSCComplete = False
 
         FORMMDI.MnuGSCData.Checked = GSCComplete
+        FORMMDI(ChecklistEnum.checkListGSCSettings) = GSCComplete
 
         Exit Sub
 ErrHandler:

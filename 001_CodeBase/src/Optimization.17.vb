@@ -604,18 +604,12 @@ Partial Module Optimization
 
         'This is the real deal
         NumObjectives = 1
-        NumDesignVariables = 10
-        NumConstraints = 10
         NumObjectives = 2
 
-        ReDim DesignVariableLowerBound(NumDesignVariables)
-        ReDim DesignVariableUpperBound(NumDesignVariables)
         ReDim X_Ref(9)
         ReDim DiscreteSetArray(0)
         ReDim X_Generated(199)
         ReDim X_Objectives(39)
-
-        ReDim ConstraintValue(200)
 
         ReDim IWK_GA(1369)
         ReDim WK_GA(999)

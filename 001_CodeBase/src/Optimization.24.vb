@@ -432,7 +432,7 @@ Partial Module Optimization
             End With
         Next j
 
-        n = NumConstraints
+        n = Math.Max(NumConstraints, 1)
         ReDim ConstraintValue(n)
         ReDim ContinuousConstraintValue(n)
     End Sub

@@ -16,8 +16,8 @@ Partial Module Optimization
     Public Enum OptimizeLevelEnum
         optlevSingleRun = 2
         optlevIterate = 4
-        optimizeNearestWidths = 4
-        OptimizeWidths = 5
+        OptimizeWidths = 4
+        optimizeNearestWidths = 5
     End Enum
 
     ''' <summary>
@@ -76,11 +76,11 @@ Partial Module Optimization
     End Enum
 
     ''' <summary>
-    ''' Diameter variation of a pipe size range: 1 discrete, 2 continuous.
+    ''' Diameter variation of a pipe size range: 0 discrete (the default), 1 continuous.
     ''' </summary>
     Public Enum DiameterVariationEnum
-        Discrete = 1
-        Continuous = 2
+        Discrete = 0
+        Continuous = 1
     End Enum
 
     Public Enum PipeSizeVariationEnum

@@ -21,7 +21,7 @@ Partial Module Optimization
         If EXE_Mode Then On Error Resume Next
 
         TotalCost = 0
-        LifeHours = CSng(CostSettings.SystemLife * Convert_To_hrs(CostSettings.SystemLifeUnits))
+        If UnitsExist(CostSettings.SystemLifeUnits) Then LifeHours = CSng(CostSettings.SystemLife * Convert_To_hrs(CostSettings.SystemLifeUnits))
 
         For p = 1 To MaxPipeIndex
             If PipeObj(p) Is Nothing Then Continue For

@@ -335,36 +335,36 @@ Partial Module Optimization
                     Case 3 : GetGSCVarText = "Insulation Thickness"
                     Case Else : WriteLog()
                 End Select
-            Case JunctionTypeEnum.Inlet
+            Case JunctionTypeEnum.BRANCH
                 Select Case VarIndex
                     Case 0 : GetGSCVarText = "Imposed Flow"
                     Case Else : WriteLog()
                 End Select
-            Case JunctionTypeEnum.Weir
+            Case JunctionTypeEnum.CHECK_VALVE
                 Select Case VarIndex
                     Case 0 : GetGSCVarText = "Loss Value"
                     Case 1 : GetGSCVarText = "CdA"
                     Case Else : WriteLog()
                 End Select
-            Case JunctionTypeEnum.Control
+            Case JunctionTypeEnum.CONTROL_VALVE
                 Select Case VarIndex
                     Case 0 : GetGSCVarText = "Control Setpoint"
                     Case Else : WriteLog()
                 End Select
-            Case JunctionTypeEnum.FanSimple
+            Case JunctionTypeEnum.FLOW_KNOWN
                 Select Case VarIndex
                     Case 0 : GetGSCVarText = "Flow"
                     Case 1 : GetGSCVarText = "Elevation"
                     Case 2 : GetGSCVarText = "Temperature"
                     Case Else : WriteLog()
                 End Select
-            Case JunctionTypeEnum.Orifice
+            Case JunctionTypeEnum.GENCOMP
                 Select Case VarIndex
                     Case 0 : GetGSCVarText = "Loss Factor"
                     Case 1 : GetGSCVarText = "CdA"
                     Case Else : WriteLog()
                 End Select
-            Case JunctionTypeEnum.HIDesuper
+            Case JunctionTypeEnum.HEAT_EXCH
                 Select Case VarIndex
                     Case 0 : GetGSCVarText = "Loss Factor"
                     Case 1 : GetGSCVarText = "Heat Rate"
@@ -377,7 +377,7 @@ Partial Module Optimization
                     Case 8 : GetGSCVarText = "Secondary Inlet Temperature"
                     Case Else : WriteLog()
                 End Select
-            Case JunctionTypeEnum.Valve
+            Case JunctionTypeEnum.ORIFICE
                 Select Case VarIndex
                     Case 0 : GetGSCVarText = "Diameter/Area"
                     Case 1 : GetGSCVarText = "Loss Factor"
@@ -386,7 +386,7 @@ Partial Module Optimization
                     Case 4 : GetGSCVarText = "CdA Sonic/Subsonic"
                     Case Else : WriteLog()
                 End Select
-            Case JunctionTypeEnum.Outlet
+            Case JunctionTypeEnum.PRESSURE_KNOWN
                 Select Case VarIndex
                     Case 0 : GetGSCVarText = "Pressure"
                     Case 1 : GetGSCVarText = "Elevation"
@@ -405,7 +405,7 @@ Partial Module Optimization
                     Case 4 : GetGSCVarText = "Control Setpoint"
                     Case Else : WriteLog()
                 End Select
-            Case JunctionTypeEnum.BackFlowPreventer
+            Case JunctionTypeEnum.RELIEF_VALVE
                 Select Case VarIndex
                     Case 0 : GetGSCVarText = "Loss Value"
                     Case 1 : GetGSCVarText = "CdA"
@@ -418,14 +418,14 @@ Partial Module Optimization
                     Case 2 : GetGSCVarText = "Temperature"
                     Case Else : WriteLog()
                 End Select
-            Case JunctionTypeEnum.Damper
+            Case JunctionTypeEnum.SCREEN_LOSS
                 Select Case VarIndex
                     Case 0 : GetGSCVarText = "Open Area"
                     Case 1 : GetGSCVarText = "Loss Factor"
                     Case 2 : GetGSCVarText = "CdA"
                     Case Else : WriteLog()
                 End Select
-            Case JunctionTypeEnum.Sprinkler
+            Case JunctionTypeEnum.SPRAY
                 Select Case VarIndex
                     Case 0 : GetGSCVarText = "Spray Area"
                     Case 1 : GetGSCVarText = "K"
@@ -435,12 +435,12 @@ Partial Module Optimization
                     Case 5 : GetGSCVarText = "CdA"
                     Case Else : WriteLog()
                 End Select
-            Case JunctionTypeEnum.FlowSplit
+            Case JunctionTypeEnum.THREE_WAY_VALVE
                 Select Case VarIndex
                     Case 0 : GetGSCVarText = "Open Percentage"
                     Case Else : WriteLog()
                 End Select
-            Case JunctionTypeEnum.HandValve
+            Case JunctionTypeEnum.VALVE
                 Select Case VarIndex
                     Case 0 : GetGSCVarText = "Loss Value"
                     Case 1 : GetGSCVarText = "Elevation"
@@ -448,7 +448,7 @@ Partial Module Optimization
                     Case 3 : GetGSCVarText = "Open Percent"
                     Case Else : WriteLog()
                 End Select
-            Case JunctionTypeEnum.PRoot
+            Case JunctionTypeEnum.VENTURI
                 Select Case VarIndex
                     Case 0 : GetGSCVarText = "Loss Factor"
                     Case 1 : GetGSCVarText = "CdA"

@@ -156,6 +156,9 @@ Public Class SizingConfigPanelForm
       PNL_SizingButtonPanel.Buttons(sizingpanelButtonsEnum.sizingpanelDependentDesignCases).Properties.Checked = True
     End If
   End Sub
+  Private Sub SizingConfigPanelForm_VisibleChanged(sender As Object, e As EventArgs) Handles Me.VisibleChanged
+    CheckChecked()
+  End Sub
   Sub CheckChecked()
     If PNL_SizingButtonPanel.Buttons(sizingpanelButtonsEnum.sizingpanelObjective).IsChecked Then
       Exit Sub

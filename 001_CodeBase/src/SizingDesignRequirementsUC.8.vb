@@ -98,7 +98,7 @@ Partial Public Class SizingDesignRequirementsUC
         If Len(NewName) = 0 Then Exit Sub
         NewIndex = ActiveConstraintManager().CreateConstraintSet(NewName)
         AddDRItemToGrid(ActiveConstraintManager(), NewIndex, False, Me.ActiveDesignReqObjType = constraintTypeEnum.constraintJcts)
-        UpdateDRApplicationGridHeaders()
+        LoadObjectsIntoDRApplicationGridAndSelect(Me.ActiveDesignReqObjType)
         DirtyFlag = True
     End Sub
 
@@ -117,7 +117,7 @@ Partial Public Class SizingDesignRequirementsUC
         NewIndex = Manager.CreateConstraintSet(NewName)
         Manager.ConstraintSet(NewIndex).CopyMeFrom(Manager.ConstraintSet(Row))
         AddDRItemToGrid(Manager, NewIndex, False, Me.ActiveDesignReqObjType = constraintTypeEnum.constraintJcts)
-        UpdateDRApplicationGridHeaders()
+        LoadObjectsIntoDRApplicationGridAndSelect(Me.ActiveDesignReqObjType)
         DirtyFlag = True
     End Sub
 
@@ -144,7 +144,7 @@ Partial Public Class SizingDesignRequirementsUC
         BTN_DeleteDR.Enabled = False
         BTN_RenameDR.Enabled = False
         BTN_DuplicateDR.Enabled = False
-        UpdateDRApplicationGridHeaders()
+        LoadObjectsIntoDRApplicationGridAndSelect(Me.ActiveDesignReqObjType)
         DirtyFlag = True
     End Sub
 

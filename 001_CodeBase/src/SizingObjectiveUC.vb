@@ -488,6 +488,7 @@ Public Class SizingObjectiveUC
             Optimization.OptimizationData.ObjectiveCategory = optobjCategoryEnum.optobjCatMonetary
 
             Call Optimization.XferOptCostInfo()
+            Call Optimization.SetOptControlStatus()
 
         End If
 
@@ -512,6 +513,7 @@ Public Class SizingObjectiveUC
             Optimization.OptimizationData.NumObjectiveCostTypes = 1
             Optimization.OptimizationData.ObjectiveCostType(Optimization.OptimizationData.NumObjectiveCostTypes) = optobjCostTypeEnum.optobjCostTypeFlowVolume
             Call Optimization.XferOptCostInfo()
+            Call Optimization.SetOptControlStatus()
 
         End If
 
@@ -534,6 +536,7 @@ Public Class SizingObjectiveUC
             Optimization.OptimizationData.NumObjectiveCostTypes = 1
             Optimization.OptimizationData.ObjectiveCostType(Optimization.OptimizationData.NumObjectiveCostTypes) = optobjCostTypeEnum.optobjCostTypeInnerSurface
             Call Optimization.XferOptCostInfo()
+            Call Optimization.SetOptControlStatus()
 
         End If
 
@@ -556,6 +559,7 @@ Public Class SizingObjectiveUC
             Optimization.OptimizationData.NumObjectiveCostTypes = 1
             Optimization.OptimizationData.ObjectiveCostType(Optimization.OptimizationData.NumObjectiveCostTypes) = optobjCostTypeEnum.optobjCostTypePipeWeight
             Call Optimization.XferOptCostInfo()
+            Call Optimization.SetOptControlStatus()
 
         End If
 
@@ -578,6 +582,7 @@ Public Class SizingObjectiveUC
             Optimization.OptimizationData.NumObjectiveCostTypes = 1
             Optimization.OptimizationData.ObjectiveCostType(Optimization.OptimizationData.NumObjectiveCostTypes) = optobjCostTypeEnum.optobjCostTypePipeFluidWeight
             Call Optimization.XferOptCostInfo()
+            Call Optimization.SetOptControlStatus()
 
 
         End If
@@ -829,7 +834,7 @@ Public Class SizingObjectiveUC
                 Optimization.OptimizationData.ObjectiveCostType(Optimization.OptimizationData.NumObjectiveCostTypes) = optobjCostTypeEnum.optobjCostTypeOperation
             End If
         End If
-
+        Call Optimization.SetOptControlStatus()
 
     End Sub
 

@@ -547,13 +547,29 @@ Partial Module SolveMod
 
     ''' <summary>
     ''' Sizing results of the pipes ObjIndex(1..NumObjs) into Values(1..) for the sizing output
-    ''' parameter ParamID, for the transient output file. The solver keeps no values for these
-    ''' parameters (a sizing run leaves its sizes in the pipes themselves), so each value is 0.
+    ''' parameter ParamID (PipeOptOutputParams), in solver units (ft, ft2), from what a sizing run
+    ''' leaves in the pipes: their solver size, cost, continuous size and discrete steps from it.
+    ''' The text parameters (material, size, type, linking, name) have no value (0).
     ''' </summary>
     Public Sub GetPipeOptOutputVars(ByVal NumObjs As Integer, ByRef ObjIndex() As Integer, ByRef Values() As Double, ByVal ParamID As Integer)
         If Values Is Nothing OrElse Values.GetUpperBound(0) < NumObjs Then ReDim Preserve Values(NumObjs)
         For i As Integer = 1 To NumObjs
-            Values(i) = 0
+            With PipeObj(ObjIndex(i))
+                Select Case ParamID
+                    Case 4 : Values(i) = .IDFeet(diaChangeEnum.diaSolver)
+                    Case 5 : Values(i) = .Area(diaChangeEnum.diaSolver)
+                    Case 6 : Values(i) = .SolverCost
+                    Case 9 : Values(i) = .DuctWidthFeet(diaChangeEnum.diaSolver)
+                    Case 10 : Values(i) = .DuctHeightFeet(diaChangeEnum.diaSolver)
+                    Case 11 : Values(i) = .ContinuousDiaFt
+                    Case 12 : Values(i) = .ContinuousWidthFt
+                    Case 13 : Values(i) = .ContinuousHeightFt
+                    Case 14 : Values(i) = .DiaNumDiscreteFromCont
+                    Case 15 : Values(i) = .WidthNumDiscreteFromCont
+                    Case 16 : Values(i) = .HeightNumDiscreteFromCont
+                    Case Else : Values(i) = 0
+                End Select
+            End With
         Next i
     End Sub
 

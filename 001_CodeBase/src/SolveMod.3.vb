@@ -70,6 +70,23 @@ Partial Module SolveMod
             If Not .TAB_JunctionOutput.TabPages.Contains(.TAB_All_Junctions) Then .TAB_JunctionOutput.TabPages.Add(.TAB_All_Junctions)
             .TAB_PipeOutput.Visible = True : .TAB_JunctionOutput.Visible = True
             .GRD_JunctionLoss.Parent = .TAB_All_Junctions : .GRD_JunctionLoss.Dock = DockStyle.Fill : .GRD_JunctionLoss.Visible = True
+            ' With automatic sizing in use, the pipes' design requirements (with a critical warning for
+            ' each one violated, and a caution for each discrete size at the end of its range) and the
+            ' sized pipes get pages of their own beside the pipe table.
+            If IsAutomatedSizingUsedAny() Then
+                .LST_GeneralWarnings.Items.Clear()
+                Call DispPipeConstraintOutput(PipeOutputOrder)
+                Call CheckDiscretePipeSizes(PipeOutputOrder)
+                Call FillPipeOptTable(.GRD_PipeOptOutput)
+                ShowOnOwnPage(.TAB_PipeOutput, .GRD_PipeConstraints, "Design_Requirements", "Design Requirements")
+                ShowOnOwnPage(.TAB_PipeOutput, .GRD_PipeOptOutput, "Sizing", "Sizing")
+                ' The cost report (with its totals in the general list) when costs are reported.
+                If CostSettings.CostLevel > 0 Then
+                    .LST_GeneralOutput.Items.Clear()
+                    Call DisplayCostReport(PipeOutputOrder, JctOutputOrder)
+                    ShowOnOwnPage(.TAB_GeneralOutput, .GRD_CostReport, "Cost_Report", "Cost Report")
+                End If
+            End If
         End With
         INPUTMOD.SetGeneralToTab(3)
         INPUTMOD.SetPipeGridToTab(3)
@@ -142,6 +159,56 @@ Partial Module SolveMod
                 For r = 1 To NumObjs
                     If IsPipe Then Idx = PipeOutputOrder(r) Else Idx = JctOutputOrder(r)
                     .set_TextMatrix(r, c, FormatNumber(Values(Idx), OutputData.Digits, TriState.True, TriState.False, TriState.False))
+                Next r
+            Next c
+        End With
+    End Sub
+
+    ''' <summary>Shows Grid alone on a page of Tab (named Name, titled Text), made the first time.</summary>
+    Private Sub ShowOnOwnPage(ByVal Tab As C1.Win.C1Command.C1DockingTab, ByVal Grid As Control, ByVal Name As String, ByVal Text As String)
+        Dim Page As C1.Win.C1Command.C1DockingTabPage = TryCast(Grid.Parent, C1.Win.C1Command.C1DockingTabPage)
+        If Page Is Nothing Then Page = New C1.Win.C1Command.C1DockingTabPage With {.Name = Name, .Text = Text}
+        If Not Tab.TabPages.Contains(Page) Then Tab.TabPages.Add(Page)
+        Grid.Parent = Page : Grid.Dock = DockStyle.Fill : Grid.Visible = True
+    End Sub
+
+    ''' <summary>
+    ''' Fills the output window's sizing table with the sizing output parameters chosen in the
+    ''' output control (OutputData.DisplayOrderPipeOpt, whose GridColumn is set to the column), one
+    ''' row per sized pipe in number order (RowData its index).
+    ''' </summary>
+    Private Sub FillPipeOptTable(ByVal Grid As RENVEVIAGrid)
+        Dim Order() As OutputDisplayStruct = OutputData.DisplayOrderPipeOpt
+        Dim Sized() As Integer = (New Integer() {0}).Concat(PipeOutputOrder.Skip(1).Where(Function(p) PipeObj(p).IsPipeDiscreteOrDependent)).ToArray()
+        Dim NumRows As Integer = Sized.GetUpperBound(0)
+        Dim NumCols As Integer = If(Order Is Nothing, 0, Math.Min(OutputData.NumPipeOptParamsUsed, Order.GetUpperBound(0)))
+        Dim Values() As Double = Nothing
+
+        With Grid
+            .Rows = NumRows + 1 : .Cols = NumCols + 1 : .FixedRows = 1 : .FixedCols = 1
+            .set_TextMatrix(0, 0, "Pipe")
+            For r As Integer = 1 To NumRows
+                .set_TextMatrix(r, 0, ToSTR(PipeObj(Sized(r)).Number))
+                .set_RowData(r, Sized(r))
+            Next r
+            For c As Integer = 1 To NumCols
+                Order(c).GridColumn = c
+                Dim Param As COutputParam = PipeOptOutputParams(Order(c).ParamID)
+                Dim Units As String = If(Order(c).OutputDisplayUnits = "None", "", Order(c).OutputDisplayUnits)
+                Dim Kind As ValueKindEnum = If(Param.UnitType = enumUnitType.utArea_Flow, ValueKindEnum.kArea, If(Param.UnitType = enumUnitType.utDiam_Hyd, ValueKindEnum.kLength, ValueKindEnum.kNone))
+                .set_TextMatrix(0, c, Param.HeaderNoUnits & If(Len(Units) > 0, vbCrLf & "(" & Units & ")", ""))
+                GetPipeOptOutputVars(NumRows, Sized, Values, Param.ID)
+                For r As Integer = 1 To NumRows
+                    With PipeObj(Sized(r))
+                        Select Case Param.ID
+                            Case 1 : Grid.set_TextMatrix(r, c, .Material)
+                            Case 2 : Grid.set_TextMatrix(r, c, .SolverSize)
+                            Case 3 : Grid.set_TextMatrix(r, c, .SolverMaterialType)
+                            Case 7 : Grid.set_TextMatrix(r, c, GetPipeLinkText(CType(.OptimizeFlag, optlevelEnum), .LinkData))
+                            Case 8 : Grid.set_TextMatrix(r, c, .Name)
+                            Case Else : Grid.set_TextMatrix(r, c, FormatNumber(ConvertFromSolver(Values(r), Kind, Units), If(Param.TextOnlyOutput, 0, OutputData.Digits), TriState.True, TriState.False, TriState.False))
+                        End Select
+                    End With
                 Next r
             Next c
         End With

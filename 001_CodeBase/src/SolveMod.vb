@@ -215,7 +215,11 @@ Module SolveMod
                 SolverError = SolverErrorEnum.NETWORK_ERROR
             Else
                 If IsDesignSearchRun(RunType) Then
-                    Call SolveDesignSearch(ShowProgress)
+                    If OptimizationUse = OptimizationUseEnum.OptimizationUseGSC AndAlso Not GSCManager.SetupSolver(Msg) Then
+                        SolverError = SolverErrorEnum.OPTIMIZATION_SETUP_ERROR
+                    Else
+                        Call SolveDesignSearch(ShowProgress)
+                    End If
                 Else
                     Call SolveNetwork(ShowProgress)
                 End If
@@ -286,13 +290,14 @@ Module SolveMod
     ''' <summary>
     ''' Automatic sizing or goal seek. The model is solved as it stands, the optimiser is set up
     ''' from it (InitializeDOT), then it proposes design variable values (OptimizeContinuous, and
-    ''' OptimizeDiscrete for discrete sizes) that are applied, solved and handed back with their
-    ''' constraints and objective until it stops; the network is then solved at the best values
-    ''' it returned.
+    ''' OptimizeDiscrete, or OptimizeGA for the genetic algorithm methods, for discrete sizes) that
+    ''' are applied, solved and handed back with their constraints and objective until it stops;
+    ''' the network is then solved at the best values it returned.
     ''' </summary>
     Private Sub SolveDesignSearch(ByVal ShowProgress As Boolean)
         Dim Info As Integer
         Dim GetGradient As Boolean
+        Dim CallGA As Integer
 
         Call SolveNetwork(ShowProgress)
         If SolverError <> SolverErrorEnum.NO_ERRORS Then Exit Sub
@@ -307,17 +312,18 @@ Module SolveMod
             Call EvaluateDesign(ShowProgress, GetFunctionCalls() <= 1)
         Loop
         If OptimizationUse = OptimizationUseEnum.OptimizationUseOptimize And OptimizationData.OptimizeLevel = optlevelEnum.optlevelDiscrete Then
-            Call InitializeDOC()
+            If IsGATypeMethod() Then Call InitializeGA() Else Call InitializeDOC()
             Info = 0
             GetGradient = False
             Do While Not CancelRequested
-                Call OptimizeDiscrete(Info, GetGradient)
+                If IsGATypeMethod() Then Call OptimizeGA(Info, CallGA) Else Call OptimizeDiscrete(Info, GetGradient)
                 If Info = 0 Then Exit Do
                 Call EvaluateDesign(ShowProgress, False)
             Loop
         End If
 
         Call EvaluateDesign(ShowProgress, False)
+        If OptimizationUse = OptimizationUseEnum.OptimizationUseGSC Then GSCManager.UpdateFinalValues()
         If OptimizationUse = OptimizationUseEnum.OptimizationUseOptimize Then Call TransferContinuousDataToPipes()
         If CancelRequested Then SolverError = SolverErrorEnum.CANCEL_SOLVER
     End Sub

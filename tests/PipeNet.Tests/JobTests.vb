@@ -83,10 +83,170 @@ Public Class JobTests
         PipeObj(1).AddConstraint("Flow")
         SetOptControlStatus()
         FORMMDI.MNU_AnalysisRun()
+        Assert.Empty(Dialogs.Messages)
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(PipeObj(1).IDFeet(diaChangeEnum.diaSolver), 0.0495, 0.0505)
+        Assert.InRange(PipeResults(1).Mdot, HandMassFlow, HandMassFlow * 1.01)
+        ' The Output window shows the design requirement output and the sized pipe on pages beside
+        ' the pipe table: the flow just above its minimum, the size 0.05 ft (0.6 inches).
+        Assert.Equal(PrimaryWindowEnum.OUTPUT_WINDOW, FORMMDI.PrimaryWindowActive)
+        Dim Req As RENVEVIAGrid = FORMOutput.GRD_PipeConstraints
+        Assert.True(FORMOutput.TAB_PipeOutput.TabPages.Contains(Req.Parent))
+        Assert.Contains("[Flow]", Req.TextMatrix(0, 1))
+        Assert.InRange(CDbl(Req.TextMatrix(1, 1).Split(ControlChars.Tab).Last()), HandMassFlow, HandMassFlow * 1.01)
+        Dim Sized As RENVEVIAGrid = FORMOutput.GRD_PipeOptOutput
+        Assert.True(FORMOutput.TAB_PipeOutput.TabPages.Contains(Sized.Parent))
+        Dim Col As Integer = Enumerable.Range(1, Sized.Cols - 1).First(Function(c) Sized.TextMatrix(0, c) = "Sized Hyd. Diameter" & vbCrLf & "(inches)")
+        Assert.InRange(CDbl(Sized.TextMatrix(1, Col)), 0.594, 0.606)
+    End Sub
+
+    <Fact>
+    Public Sub DiscreteSizingRunStepsUpToTheCandidateThatCarriesTheFlow()
+        BuildTwoPressureModel()
+        PipeObj(1).ID = 0.1
+        ' The discrete level: the pipe must end on one of five sizes. A fifth more than the hand
+        ' flow needs 0.0523 ft; the nearest size (0.05 ft) carries too little, so the search
+        ' steps up to 0.06 ft.
+        FORMMDI.APS_ANS_SizingMode = aps_ans_sizingmodeEnum.aps_ans_sizingmodeNetwork
+        With OptimizationData
+            .OptimizeLevel = optlevelEnum.optlevelDiscrete
+            .ObjectiveCategory = optobjCategoryEnum.optobjCatEngineering
+            .NumObjectiveCostTypes = 1
+            ReDim .ObjectiveCostType(1)
+            .ObjectiveCostType(1) = optobjCostTypeEnum.optobjCostTypeFlowVolume
+        End With
+        Dim Sizes As Double() = {0.03, 0.04, 0.05, 0.06, 0.08}
+        ReDim PipeSizeRange(1)
+        NumberOfProjectPipeSizeRanges = 1
+        With PipeSizeRange(1)
+            .Name = "Range"
+            .DiameterVariation = DiameterVariationEnum.Discrete
+            .NumDiscreteSizes = Sizes.Length
+            ReDim .DiscreteSizeList(Sizes.Length)
+            For i As Integer = 1 To Sizes.Length
+                .DiscreteSizeList(i).TrueDiameter = Sizes(i - 1)
+            Next
+        End With
+        PipeConstraints.ConstraintSet(PipeConstraints.CreateConstraintSet("Flow")).AddConstraintParam(CConstraintManager.pipeconstEnums.CNPIPE_MIN_MFLOW, "", CSng(HandMassFlow * 1.2), "lbm/sec")
+        PipeObj(1).OptimizeFlag = optlevelEnum.optlevelDiscrete
+        PipeObj(1).PipeSizeRangeName = "Range"
+        PipeObj(1).AddConstraint("Flow")
+        SetOptControlStatus()
+        FORMMDI.MNU_AnalysisRun()
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.Empty(Dialogs.Messages)
+        Assert.InRange(PipeObj(1).IDFeet(diaChangeEnum.diaSolver), 0.0599, 0.0601)
+        Assert.True(PipeResults(1).Mdot >= HandMassFlow * 1.2)
+    End Sub
+
+    <Fact>
+    Public Sub SizingPanelPagesSetUpTheRunThatSizesThePipe()
+        BuildTwoPressureModel()
+        PipeObj(1).ID = 0.1
+        ' Automatic sizing is a licensed module: the test starts behind its check. The checklist item
+        ' is left open by an earlier look at an unfinished set-up.
+        FORMMDI.APS_ANS_SizingMode = aps_ans_sizingmodeEnum.aps_ans_sizingmodeNetwork
+        OptimizationData.OptimizeLevel = OptimizeLevelEnum.optlevIterate
+        OptimizationData.NumObjectiveCostTypes = 0
+        SetOptControlStatus()
+        Assert.False(FORMMDI.ModelReady)
+        Dim Flags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        Dim ClickCell = Sub(G As Control, R As Integer, C As Integer)
+                            Dim Cell As Drawing.Rectangle = CType(GetType(C1.Win.C1FlexGrid.C1FlexGridBase).GetMethod("CellRect", Flags).Invoke(G, {R, C}), Drawing.Rectangle)
+                            Dim Mouse As New MouseEventArgs(MouseButtons.Left, 1, Cell.X + 3, Cell.Y + 3, 0)
+                            For Each Handler As String In {"OnMouseMove", "OnMouseDown", "OnMouseUp"}
+                                G.GetType().GetMethod(Handler, Flags).Invoke(G, {Mouse})
+                            Next
+                            G.GetType().GetMethod("OnClick", Flags).Invoke(G, {EventArgs.Empty})
+                        End Sub
+        Dim PageShown = Function() FORMSizingPanel.SplitContainerControl1.Panel1.Controls(0)
+        FORMMDI.SetActiveForm(FORMSizingPanel)
+        ' Objective: least flow volume.
+        CType(PageShown(), SizingObjectiveUC).OPT_Obj_FlowVolume.Checked = True
+        ' Size/cost assignments: the pipe's size changes.
+        FORMSizingPanel.BTN_ButtonPanelRight.PerformClick()
+        Dim Assign As SizingCostAssignmentsUC = CType(PageShown(), SizingCostAssignmentsUC)
+        Assign.BTN_Select_All.PerformClick()
+        CType(GetType(SizingCostAssignmentsUC).GetField("_BTN_SizeChanges", Flags).GetValue(Assign), Button).PerformClick()
+        ' Candidate sets: a new set, given to the pipe. No pipe material database here, so its sizes are set in code.
+        FORMSizingPanel.BTN_ButtonPanelRight.PerformClick()
+        Dim Sets As SizingCandidateSetsUC = CType(PageShown(), SizingCandidateSetsUC)
+        Dialogs.Answer(Of NameForm)(Sub(f)
+                                        f.TXT_Name.Text = "Range"
+                                        f.BTN_OK.PerformClick()
+                                    End Sub)
+        Dialogs.Answer(Of PipeSizeSelectionForm)(Sub(f) f.BTN_OK.PerformClick())
+        Sets.BTN_NewSet.PerformClick()
+        Dim SetIndex As Integer = NumberOfProjectPipeSizeRanges
+        With PipeSizeRange(SetIndex)
+            .NumDiscreteSizes = 2
+            ReDim .DiscreteSizeList(2)
+            .DiscreteSizeList(1).TrueDiameter = 0.02
+            .DiscreteSizeList(2).TrueDiameter = 0.2
+        End With
+        For r As Integer = 1 To Sets.GRD_SetApplication.Rows - 1
+            If CInt(Sets.GRD_SetApplication.RowData(r)) = -1 Then ClickCell(Sets.GRD_SetApplication, r, 1 + SetIndex)
+        Next
+        ' Design requirements: a minimum mass flow of the hand flow, given to the pipe.
+        FORMSizingPanel.BTN_ButtonPanelRight.PerformClick()
+        Dim Req As SizingDesignRequirementsUC = CType(PageShown(), SizingDesignRequirementsUC)
+        Dialogs.Answer(Of NameForm)(Sub(f)
+                                        f.TXT_Name.Text = "Flow"
+                                        f.BTN_OK.PerformClick()
+                                    End Sub)
+        Req.BTN_NewDR.PerformClick()
+        Dim Row As Integer = PipeConstraints.NumConstraintSets
+        Dim Grid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic = Req.GRD_DesignRequirements
+        For Each Pick As String() In {New String() {"2", "Mass Flow Rate"}, New String() {"4", "Minimum"}, New String() {"5", CStr(HandMassFlow)}}
+            ClickCell(Grid, Row, CInt(Pick(0)))
+            Grid.StartEditing(Row, CInt(Pick(0)))
+            If Pick(0) = "5" Then
+                Grid.EditText = Pick(1)
+            Else
+                Req.CMB_DesignReqEditor.SelectedItem = Pick(1)
+                GetType(ComboBox).GetMethod("OnDropDownClosed", Flags).Invoke(Req.CMB_DesignReqEditor, {EventArgs.Empty})
+            End If
+            GetType(C1.Win.C1FlexGrid.C1FlexGridBase).GetMethod("FinishEdit", Flags).Invoke(Grid, {True})
+        Next
+        Req.OPT_DisplayDRApplication_All.PerformClick()
+        For r As Integer = 1 To Req.GRD_DesignReqApplication.Rows - 1
+            If CInt(Req.GRD_DesignReqApplication.RowData(r)) = 1 Then ClickCell(Req.GRD_DesignReqApplication, r, Row)
+        Next
+        ' Sizing method: continuous.
+        FORMSizingPanel.BTN_ButtonPanelRight.PerformClick()
+        CType(PageShown(), SizingMethodUC).OPT_Optimize_Continuous.Checked = True
+        Assert.True(FORMMDI.ModelReady)
+        FORMMDI.MNU_AnalysisRun()
         Assert.True(SolverConverged, SolverMessage)
         Assert.InRange(PipeObj(1).IDFeet(diaChangeEnum.diaSolver), 0.0495, 0.0505)
         Assert.InRange(PipeResults(1).Mdot, HandMassFlow, HandMassFlow * 1.01)
     End Sub
+
+    <Fact>
+    Public Sub GoalSeekRaisesTheInletPressureUntilThePipeCarriesTheGoalFlow()
+        BuildTwoPressureModel()
+        ' Goal seek is a licensed module: the test starts behind its check. Its window's new rows are
+        ' the first assigned pressure's pressure (J1) as the variable and pipe P1's mass flow as the
+        ' goal; 6E-4 lbm/sec needs a higher inlet pressure than the 14.8 psia that carries 4.4E-4.
+        FORMMDI.gscAccess = gscAccessEnum.gscAccessUse
+        Dialogs.Answer(Of GSCForm)(
+            Sub(f)
+                f.BTN_NewVariable.PerformClick()
+                f.TAB_Specs.SelectedTab = f.TAB_Goals
+                f.BTN_NewGoal.PerformClick()
+                f.GRD_Goals.TextMatrix(1, 6) = "0.0006"
+                f.GRD_Goals.TextMatrix(1, 7) = "lbm/sec"
+                f.BTN_OK.PerformClick()
+            End Sub)
+        FORMMDI.MNU_AnalysisGSC()
+        FORMMDI.MNU_AnalysisRun()
+        Assert.Empty(Dialogs.Messages)
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(PipeResults(1).Mdot, 0.000594, 0.000606)
+        Assert.InRange(JctObj(JctIndexFromTag(1)).JPresKnown.PressureSolver, 14.81, 14.9)
+        Assert.InRange(GSCManager.GoalObj(1).GoalActualSolver, 0.000594, 0.000606)
+    End Sub
+
 
     <Fact>
     Public Sub SampleModelRunsWithMassBalanceAtEveryJunction()
