@@ -31,6 +31,8 @@ Partial Module CommonFiles
                 End Select
             Case PathsEnum.UserAppDataRoot
                 LocalPath = GetSpecialFolder(CSIDL_APPDATA)
+            Case 7 ' the model folder (the main program's MODEL_DIR)
+                LocalPath = ProjectDir
             Case PathsEnum.Special 'Log file save path
                 LocalPath = PathObj(pathType).CurrentPath
         End Select
