@@ -29,9 +29,16 @@ Namespace C1.Win.C1FlexGrid.StubInternals
                             ByVal row2 As Integer, ByVal col2 As Integer, ByVal value As Object)
             If row2 < 0 Then row2 = row1
             If col2 < 0 Then col2 = col1
+            ' Text with tabs is a row of fields, one a column from the first (the callers' output rows).
+            Dim Fields() As String = Nothing
+            If setting = CellPropertySettings.flexcpText AndAlso TypeOf value Is String AndAlso CStr(value).Contains(vbTab) Then Fields = CStr(value).Split(ControlChars.Tab)
             For r As Integer = Math.Min(row1, row2) To Math.Max(row1, row2)
                 For c As Integer = Math.Min(col1, col2) To Math.Max(col1, col2)
-                    SetCellProperty(setting, r, c, value)
+                    If Fields Is Nothing Then
+                        SetCellProperty(setting, r, c, value)
+                    ElseIf c - Math.Min(col1, col2) < Fields.Length Then
+                        SetCellProperty(setting, r, c, Fields(c - Math.Min(col1, col2)))
+                    End If
                 Next
             Next
         End Sub

@@ -93,7 +93,8 @@ Public Class JobTests
         Dim Req As RENVEVIAGrid = FORMOutput.GRD_PipeConstraints
         Assert.True(FORMOutput.TAB_PipeOutput.TabPages.Contains(Req.Parent))
         Assert.Contains("[Flow]", Req.TextMatrix(0, 1))
-        Assert.InRange(CDbl(Req.TextMatrix(1, 1).Split(ControlChars.Tab).Last()), HandMassFlow, HandMassFlow * 1.01)
+        Assert.Equal("1", Req.TextMatrix(1, 0))
+        Assert.InRange(CDbl(Req.TextMatrix(1, 1)), HandMassFlow, HandMassFlow * 1.01)
         Dim Sized As RENVEVIAGrid = FORMOutput.GRD_PipeOptOutput
         Assert.True(FORMOutput.TAB_PipeOutput.TabPages.Contains(Sized.Parent))
         Dim Col As Integer = Enumerable.Range(1, Sized.Cols - 1).First(Function(c) Sized.TextMatrix(0, c) = "Sized Hyd. Diameter" & vbCrLf & "(inches)")
