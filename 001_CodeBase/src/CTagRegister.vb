@@ -759,7 +759,7 @@ Friend Class CTagRegister
         Dim Tags As New Dictionary(Of Integer, Boolean)
         Dim z As Integer = mvarStartIndex
         Dim InCurrent As Boolean
-        Do Until z = 0
+        Do Until z > mvarNumTagsUsed Or z = 0
             With mvarTagNode(z)
                 InCurrent = .IsTagInCurrentScenario()
                 If Not (OtherScenariosOnly And InCurrent) And Not (UsedOnly And .NumScenarios = 0) Then

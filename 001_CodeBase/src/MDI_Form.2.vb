@@ -71,6 +71,8 @@ Partial Public Class MDI_Form
         ClearModelObjects()
         Call InitializeProjectObjects()
         SetupNewProject()
+        InitializeLayers(True, False)
+        WorkspaceLayers.AnimLayerVisibleCheck()
         ModelSavedFlag = True
     End Sub
 

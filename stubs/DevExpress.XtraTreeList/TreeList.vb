@@ -238,6 +238,8 @@ Namespace DevExpress.XtraTreeList
         Friend Sub NodeRemoved(node As TreeListNode)
             Selection.RemoveQuiet(node)
             If mFocused Is node Then mFocused = Nothing
+            ' Node ids are the unbound records' indexes: an emptied tree numbers its nodes from 0 again.
+            If Nodes.Count = 0 Then mNextId = 0
         End Sub
 
         Friend Sub OnSelectionChangedInternal()

@@ -100,4 +100,18 @@ Public Class WorkspaceScenarioTests
         GetType(ScenarioMgrControl).GetMethod("Command_ItemClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Manager, New Object() {Command, New C1.Win.C1Command.ClickEventArgs(New C1.Win.C1Command.C1CommandLink(Command))})
     End Sub
 
+    ' File, New sets out the base layer on the layers tab; junctions and pipes added afterwards go
+    ' into it when the layers are reloaded.
+    <Fact>
+    Public Sub NewModelPutsObjectsInTheBaseLayer()
+        FORMMDI.MNU_FileNew()
+        Dim Base As Workspace_Layers_DS.LayerRow = WorkspaceLayersDS.Layer.FindByLayerID(1)
+        Assert.Equal("[All Objects Layer]", Base.LayerName)
+        Assert.Same(Base, FORMMDI.WorkspaceLayers.TreeList_Layer.Nodes(1).Nodes(0).Tag)
+        BuildTwoPressureModel()
+        FORMMDI.WorkspaceLayers.BarButtonItem6.PerformClick()
+        Assert.True(JctExistsInLayer(1, 2))
+        Assert.True(PipeExistsInLayer(1, 1))
+    End Sub
+
 End Class
