@@ -503,7 +503,7 @@ Partial Module SolveMod
         If Speed > 0 Then
             Ratio = Speed / 100.0
         ElseIf UseJunctionSpeed And Pump.Speed > 0 Then
-            Ratio = Pump.Speed / 100.0
+            Ratio = Pump.Speed 'a fraction of the curve's speed (0.85 is 85%)
         End If
 
         'flow in the curve's units, at the curve's speed

@@ -158,7 +158,7 @@ Module SolveMod
     Private JctNodeOut() As Integer
 
     Private NumElems As Integer
-    Private ElemKind() As Integer '1 = pipe, 2 = junction loss
+    Private ElemKind() As Integer '1 = pipe, 2 = junction loss, 3 = pump or compressor
     Private ElemObj() As Integer
     Private ElemFrom() As Integer
     Private ElemTo() As Integer
@@ -455,9 +455,9 @@ Module SolveMod
 
     ''' <summary>
     ''' Builds nodes and elements. Each junction has one node; a junction with two pipes and a
-    ''' loss (valve) gets a second node so that its loss is an element between its inlet and
-    ''' outlet side. Tanks and assigned-pressure junctions fix their node pressure; assigned-flow
-    ''' junctions add an external flow.
+    ''' loss (valve) or a pump (curve or fixed flow) gets a second node so that its loss or pump
+    ''' is an element between its inlet and outlet side. Tanks and assigned-pressure junctions
+    ''' fix their node pressure; assigned-flow junctions add an external flow.
     ''' </summary>
     Private Function BuildNetwork(ByRef Msg As String) As Boolean
         Dim j, p, n, e As Integer
@@ -533,13 +533,14 @@ Module SolveMod
             Return False
         End If
 
-        'junction loss elements (two-pipe junctions with a loss)
+        'junction loss and pump elements (two-pipe junctions with a loss or a pump)
         For j = 1 To MaxJctIndex
             If JctObj(j) Is Nothing Then Continue For
             If JctObj(j).NumberOfPipes <> 2 Then Continue For
             If NodeFixed(JctNodeIn(j)) Then Continue For
             K = JunctionLossK(j)
-            If K > 0 Or JctObj(j).SpecialConditionSolver > 0 Then
+            Dim IsPump As Boolean = JctObj(j).JctType = JunctionTypeEnum.PUMP AndAlso JctObj(j).JPump.PumpType <= 2
+            If K > 0 Or IsPump Or JctObj(j).SpecialConditionSolver > 0 Then
                 InPipe = JctObj(j).PipeIndex(1)
                 OutPipe = JctObj(j).PipeIndex(2)
                 If PipeObj(OutPipe).DownstreamJctIndex = j And PipeObj(InPipe).UpstreamJctIndex = j Then
@@ -553,7 +554,7 @@ Module SolveMod
                 'the second node belongs to the outlet pipe
                 If JctObj(j).SpecialConditionSolver <= 0 Then
                     NumElems += 1
-                    ElemKind(NumElems) = 2
+                    ElemKind(NumElems) = If(IsPump, 3, 2)
                     ElemObj(NumElems) = j
                     ElemFrom(NumElems) = JctNodeIn(j)
                     ElemTo(NumElems) = JctNodeOut(j)
@@ -793,7 +794,7 @@ Module SolveMod
     ''' fittings, acceleration and the weight of the gas:
     '''   Pa^2 - Pb^2 - 2 Pm^2 dz/(R T) = (G^2 R T / gc) (f L/D + K + 2 ln(Pup/Pdown)),  G = mdot / A
     ''' with the friction factor iterated on the Reynolds number. A junction loss uses
-    ''' dP = K G^2 / (2 rho_up gc).
+    ''' dP = K G^2 / (2 rho_up gc); a pump gives its flow by PumpFlow.
     ''' </summary>
     Private Function ElementFlow(ByVal e As Integer, ByVal Pa As Double, ByVal Pb As Double, ByRef Ff As Double) As Double
         Dim PaF, PbF, PmF, S, Den, Tup, Mdot, MdotOld, Re, Mu, D, L, Eps, A, Dz, RhoUp As Double
@@ -802,6 +803,7 @@ Module SolveMod
 
         A = ElemArea(e)
         If A <= 0 Then Return 0
+        If ElemKind(e) = 3 Then Return PumpFlow(ElemObj(e), Pa, Pb)
         PaF = Math.Max(Pa, 0.0001) * 144
         PbF = Math.Max(Pb, 0.0001) * 144
 
@@ -857,6 +859,52 @@ Module SolveMod
         Next Iter
 
         Return Sgn * Mdot
+    End Function
+
+    ''' <summary>
+    ''' Mass flow (lbm/sec) through the pump or compressor junction j for the stagnation pressures
+    ''' Pa at its inlet and Pb at its outlet (psia). A fixed volumetric flow pump (PumpType 1) gives
+    ''' its flow at the inlet density, a fixed mass flow pump (2) its flow; a pump curve (0) gives
+    ''' the flow at which its rise (CompressorDP at the solver speed and the inlet density) is
+    ''' Pb - Pa, by bisection on the curve falling with flow, and no flow when the outlet is at or
+    ''' above the shut-off rise.
+    ''' </summary>
+    Private Function PumpFlow(ByVal j As Integer, ByVal Pa As Double, ByVal Pb As Double) As Double
+        Dim Pump As CJctPump = JctObj(j).JPump
+        Dim DP As Double = Pb - Pa
+        Dim MLo As Double = 0
+        Dim MHi As Double = 1
+        Dim i As Integer
+
+        Select Case Pump.PumpType
+            Case 1 : Return Pump.CompressorDesignFlowVol(diaChangeEnum.diaSolver) * PumpInletDensity(j, Pa)
+            Case 2 : Return Pump.DesignFlowHead * Convert_To_lbm_s(Pump.DesignFlowHeadUnits)
+        End Select
+        If PumpRise(j, 0, Pa) <= DP Then Return 0
+        Do While PumpRise(j, MHi, Pa) > DP And i < 60
+            MLo = MHi
+            MHi = 2 * MHi
+            i += 1
+        Loop
+        For i = 1 To 200
+            Dim MMid As Double = (MLo + MHi) / 2
+            If PumpRise(j, MMid, Pa) > DP Then MLo = MMid Else MHi = MMid
+            If MHi - MLo <= 0.000000000001 * MHi Then Exit For
+        Next i
+        Return (MLo + MHi) / 2
+    End Function
+
+    ''' <summary>
+    ''' Rise (psid) of the curve of pump junction j at Mdot (lbm/sec), at the solver speed and the
+    ''' inlet density for the inlet pressure Pa (psia).
+    ''' </summary>
+    Private Function PumpRise(ByVal j As Integer, ByVal Mdot As Double, ByVal Pa As Double) As Double
+        Return CompressorDP(j, Mdot, True, JctObj(j).JPump.SpeedSolver * 100, False, False, PumpInletDensity(j, Pa))
+    End Function
+
+    ''' <summary>Density (lbm/ft3) of the gas entering pump junction j at the inlet pressure Pa (psia).</summary>
+    Private Function PumpInletDensity(ByVal j As Integer, ByVal Pa As Double) As Single
+        Return CSng(Math.Max(Pa, 0.0001) * 144 / (FluidRg * NodeT(JctNodeIn(j))))
     End Function
 
     ''' <summary>
@@ -971,6 +1019,17 @@ Module SolveMod
                         End If
                     End If
                 Next n
+                'a pump curve more than 1 percent below its shut-off rise goes at most half way to it
+                '(the curve's slope there would overshoot, and past it the flow has no slope)
+                For e = 1 To NumElems
+                    If ElemKind(e) = 3 AndAlso JctObj(ElemObj(e)).JPump.PumpType = 0 Then
+                        Dim StepA As Double = If(NodeEqn(ElemFrom(e)) > 0, dP(NodeEqn(ElemFrom(e))), 0)
+                        Dim StepB As Double = If(NodeEqn(ElemTo(e)) > 0, dP(NodeEqn(ElemTo(e))), 0)
+                        Dim ShutOff As Double = PumpRise(ElemObj(e), 0, NodeP(ElemFrom(e)))
+                        Dim ToShutOff As Double = ShutOff - (NodeP(ElemTo(e)) - NodeP(ElemFrom(e)))
+                        If ToShutOff > 0.01 * ShutOff And StepB - StepA > ToShutOff Then Damp = Math.Min(Damp, 0.5 * ToShutOff / (StepB - StepA))
+                    End If
+                Next e
                 Damp = Damp * Relax
                 For n = 1 To NumNodes
                     If NodeEqn(n) > 0 Then

@@ -249,6 +249,72 @@ Public Class JobTests
     End Sub
 
 
+    ' Air at 68 deg. F from 14.7 psia through pipe 1 (500 ft, 0.05 ft across), a compressor with
+    ' the curve rise = 0.5 - 0.04 Q^2 (psid, Q in lbm/hr) and pipe 2 (the same) into 15.0 psia.
+    ' Laminar isothermal pipes: P1^2 - P2^2 = 256 mu R T L mdot / (gc pi D^4) = 0.929 psia^2 per
+    ' lbm/hr for 500 ft (half the 1000 ft pipe of HandMassFlow). So 14.7^2 - Pin^2 = 0.929 Q,
+    ' Pout^2 - 15.0^2 = 0.929 Q and Pout - Pin = 0.5 - 0.04 Q^2: Q = 1.587 lbm/hr (4.41E-4
+    ' lbm/s), Pin = 14.650, Pout = 15.049 psia, rise 0.399 psid.
+    <Fact>
+    Public Sub CompressorCurveRaisesThePressureAtTheHandFlow()
+        Dim Api As New AFTAPI.AFTAPIService
+        Assert.Equal("", Api.AFTAPIAddJctByCoords(JunctionTypeEnum.PRESSURE_KNOWN, 1, 100, 100))
+        Assert.Equal("", Api.AFTAPIAddJctByCoords(JunctionTypeEnum.PUMP, 2, 300, 100))
+        Assert.Equal("", Api.AFTAPIAddJctByCoords(JunctionTypeEnum.PRESSURE_KNOWN, 3, 500, 100))
+        Assert.Equal("", Api.AFTAPIAddPipe(1, 1, 2))
+        Assert.Equal("", Api.AFTAPIAddPipe(2, 2, 3))
+        AutoConnectAll(False)
+        For Each Jct As Object() In {New Object() {1, 14.7!}, New Object() {3, 15.0!}}
+            With JctObj(JctIndexFromTag(CInt(Jct(0))))
+                .JPresKnown.Pressure = CSng(Jct(1))
+                .JPresKnown.PressureUnits = "psia"
+                .JPresKnown.Temperature = 68
+                .JPresKnown.TemperatureUnits = "deg. F"
+                .IsJctDefined(False, False)
+            End With
+        Next
+        Dim j As Integer = JctIndexFromTag(2)
+        ' What the compressor window's OK leaves for a curve of pressure rise against mass flow.
+        With JctObj(j).JPump
+            .PumpType = 0
+            .Speed = 1
+            .AddPumpConfig()
+            .CurrentConfig = 1
+            .FlowType = 1
+            .FlowUnits = "lbm/hr"
+            .PressureType = 1
+            .PressureUnits = "psid"
+            .PumpConfig(1).CurveFitConstant(0) = 0.5
+            .PumpConfig(1).CurveFitConstant(2) = -0.04
+        End With
+        JctObj(j).IsJctDefined(False, False)
+        For p As Integer = 1 To 2
+            With PipeObj(p)
+                .LengthUnits = "feet"
+                .AddLengthSegment(500)
+                .IDUnits = "feet"
+                .ID = 0.05
+                .IsPipeDefined(True)
+            End With
+        Next
+        ReDim SystemData.ProjectFluid(1)
+        SystemData.ProjectFluid(1) = New CFluid
+        SystemData.ProjectFluid(1).FluidName = "air"
+        SystemData.NumberOfProjectFluids = 1
+        SetModelStatus(False, True, False)
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.True(SolverConverged, SolverMessage)
+        Dim Flow(), Rise() As Double
+        GetPumpSumOutputVars(1, {0, j}, Flow, pumpsumOutputEnum.pumpsumMassFlow, "lbm/hr")
+        GetPumpSumOutputVars(1, {0, j}, Rise, pumpsumOutputEnum.pumpsumDP, "psid")
+        Assert.InRange(Flow(1), 1.587 * 0.98, 1.587 * 1.02)
+        Assert.InRange(PipeResults(2).Mdot, PipeResults(1).Mdot * 0.999999, PipeResults(1).Mdot * 1.000001)
+        Dim Curve As Double = 0.5 - 0.04 * Flow(1) ^ 2
+        Assert.InRange(Rise(1), Curve * 0.99, Curve * 1.01)
+    End Sub
+
     <Fact>
     Public Sub SampleModelRunsWithMassBalanceAtEveryJunction()
         ' The sample model ships beside the program.
