@@ -888,7 +888,7 @@ Partial Module Optimization
 
             ' Cost types that are computed but have no column of their own are summed over every
             ' pipe (pipe and loss parts) and junction, shown or hidden, so the model totals still
-            ' include them.
+            ' include them. Items whose costs are not calculated hold the N/A flag and add nothing.
             UnshownTotalCostOptTypes = 0.0#
             UnshownTotalCostAllTypes = 0.0#
             For k = 1 To NumCostTypes
@@ -918,6 +918,7 @@ Partial Module Optimization
                             row = PipeIndexFromRow(p)
                             OneCost = PipeObj(row).GetCostForType(CostTypes(k), COMPDATA.objtypesEnum.objtypePipe)
                             OneCost = OneCost + PipeObj(row).GetCostForType(CostTypes(k), COMPDATA.objtypesEnum.objtypeAddLoss)
+                            If OneCost < GetSpecialOutputFlags(0, True) Then OneCost = 0 ' not costed (the N/A flag)
                             If CalculateCostOnlyFlag = True And PipeObj(row).OptimizeFlag >= 3 Then
                                 UnshownTotalCostOptTypes = UnshownTotalCostOptTypes + OneCost
                             Else
@@ -927,6 +928,7 @@ Partial Module Optimization
                         For p = 1 To MaxJctIndex
                             jct = JctIndexFromRow(p)
                             OneCost = JctObj(jct).GetCostForType(CostTypes(k))
+                            If OneCost < GetSpecialOutputFlags(0, True) Then OneCost = 0 ' not costed (the N/A flag)
                             If CalculateCostOnlyFlag = True And JctObj(jct).JctOptimizationLevel >= 3 Then
                                 UnshownTotalCostOptTypes = UnshownTotalCostOptTypes + OneCost
                             Else
@@ -940,11 +942,13 @@ Partial Module Optimization
                             row = PipeIndexFromRow(p)
                             OneCost = PipeObj(row).GetCostForType(CostTypes(k), COMPDATA.objtypesEnum.objtypePipe)
                             OneCost = OneCost + PipeObj(row).GetCostForType(CostTypes(k), COMPDATA.objtypesEnum.objtypeAddLoss)
+                            If OneCost < GetSpecialOutputFlags(0, True) Then OneCost = 0 ' not costed (the N/A flag)
                             UnshownTotalCostAllTypes = UnshownTotalCostAllTypes + OneCost
                         Next p
                         For p = 1 To MaxJctIndex
                             jct = JctIndexFromRow(p)
                             OneCost = JctObj(jct).GetCostForType(CostTypes(k))
+                            If OneCost < GetSpecialOutputFlags(0, True) Then OneCost = 0 ' not costed (the N/A flag)
                             UnshownTotalCostAllTypes = UnshownTotalCostAllTypes + OneCost
                         Next p
 

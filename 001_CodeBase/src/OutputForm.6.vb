@@ -385,8 +385,9 @@ Partial Friend Class OutputForm
         End If
 
         With LBL_Directions
-            ' Acts only when the requested state differs from the current visibility, so repeated
-            ' calls do not reset the text or layout.
+            ' Showing acts only when the label is not shown, so repeated calls do not reset the text
+            ' or layout. Hiding always acts: Visible reads False while the window itself is hidden
+            ' (results are filled before the Output window is brought forward).
             If State = True And .Visible = False Then
                 If OutputData.MultiScenDisplay = 1 Then
                     Temp = "To see output first complete the Checklist then choose Run Model from the Analysis Menu or toolbar."
@@ -419,7 +420,7 @@ Partial Friend Class OutputForm
                 End If
                 .Visible = True
 
-            ElseIf State = False And .Visible = True Then
+            ElseIf State = False Then
                 If GeneralDebugFlag = gendebugEnum.gendebugStatup Then
                     InActionString = "In ShowLabelDirections: setting visible false"
                     WriteDebugLineToFile(InActionString, 0, "", 1, 0, False)

@@ -51,9 +51,9 @@ Partial Module SolveMod
     End Sub
 
     ''' <summary>
-    ''' Fills the output window's pipe and junction tables with the parameters chosen in the
-    ''' output control (OutputData.DisplayOrderPipe and DisplayOrderJct), one row per object in
-    ''' number order.
+    ''' Fills the output window's general information list, and its pipe and junction tables with
+    ''' the parameters chosen in the output control (OutputData.DisplayOrderPipe and
+    ''' DisplayOrderJct), one row per object in number order.
     ''' </summary>
     Public Sub ViewResults(ByVal CalledFromStart As Boolean, ByVal PrintOnly As Boolean, ByVal UpdateWindows As Boolean, ByVal TimeStep As Integer)
         If FORMOutput Is Nothing Then Exit Sub
@@ -68,7 +68,12 @@ Partial Module SolveMod
             .P1.Visible = True : .P2.Visible = True : .P3.Visible = True
             If Not .TAB_PipeOutput.TabPages.Contains(.TAB_Pipes) Then .TAB_PipeOutput.TabPages.Add(.TAB_Pipes)
             If Not .TAB_JunctionOutput.TabPages.Contains(.TAB_All_Junctions) Then .TAB_JunctionOutput.TabPages.Add(.TAB_All_Junctions)
-            .TAB_PipeOutput.Visible = True : .TAB_JunctionOutput.Visible = True
+            .TAB_GeneralOutput.Visible = True : .TAB_PipeOutput.Visible = True : .TAB_JunctionOutput.Visible = True
+            ' The general information: solution control, fluid and system properties.
+            .LST_GeneralOutput.Items.Clear()
+            Call GeneralSolutionControlInfo(.LST_GeneralOutput)
+            Call GeneralFluidInfo_Arrow(.LST_GeneralOutput)
+            Call GeneralSystemInfo(.LST_GeneralOutput)
             .GRD_JunctionLoss.Parent = .TAB_All_Junctions : .GRD_JunctionLoss.Dock = DockStyle.Fill : .GRD_JunctionLoss.Visible = True
             ' With automatic sizing in use, the pipes' design requirements (with a critical warning for
             ' each one violated, and a caution for each discrete size at the end of its range) and the
@@ -80,12 +85,12 @@ Partial Module SolveMod
                 Call FillPipeOptTable(.GRD_PipeOptOutput)
                 ShowOnOwnPage(.TAB_PipeOutput, .GRD_PipeConstraints, "Design_Requirements", "Design Requirements")
                 ShowOnOwnPage(.TAB_PipeOutput, .GRD_PipeOptOutput, "Sizing", "Sizing")
-                ' The cost report (with its totals in the general list) when costs are reported.
-                If CostSettings.CostLevel > 0 Then
-                    .LST_GeneralOutput.Items.Clear()
-                    Call DisplayCostReport(PipeOutputOrder, JctOutputOrder)
-                    ShowOnOwnPage(.TAB_GeneralOutput, .GRD_CostReport, "Cost_Report", "Cost Report")
-                End If
+            End If
+            ' The cost report (with its totals in the general list) when costs are reported, with
+            ' automatic sizing or with cost calculation chosen on its own.
+            If CostSettings.CostLevel > 0 And (IsAutomatedSizingUsedAny() Or FORMMDI.costcalcMode <> costcalcmodeEnum.costcalcDoNotCalc) Then
+                Call DisplayCostReport(PipeOutputOrder, JctOutputOrder)
+                ShowOnOwnPage(.TAB_GeneralOutput, .GRD_CostReport, "Cost_Report", "Cost Report")
             End If
         End With
         INPUTMOD.SetGeneralToTab(3)

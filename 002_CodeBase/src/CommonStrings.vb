@@ -7,7 +7,7 @@ Partial Module CommonStrings
     ''' A "/" takes priority over spaces: the first part ends with the "/" and the second holds
     ''' everything after it.
     ''' </summary>
-    Friend Sub SplitTextInTwo(ByVal InString As String, ByVal Outstring1 As String, ByVal Outstring2 As String)
+    Friend Sub SplitTextInTwo(ByVal InString As String, ByRef Outstring1 As String, ByRef Outstring2 As String)
 
         Dim BreakChar As String
         Dim BreakPos As Integer

@@ -316,6 +316,30 @@ Public Class JobTests
     End Sub
 
     <Fact>
+    Public Sub CostReportRunShowsTheGeneralInformationAndTheEngineeringCost()
+        BuildTwoPressureModel()
+        ' Cost reporting without sizing, as the cost settings window's OK stores it: the pipe's
+        ' flow volume, pi/4 x 0.05^2 x 1000 = 1.963 ft3.
+        FORMMDI.MNU_Analysis_CostCalc(optlevelEnum.optlevelCostReportOnly)
+        CostSettings.CostLevel = 2
+        CostSettings.CostDataType = optobjCategoryEnum.optobjCatEngineering
+        CostSettings.NumCostTypes = 1
+        CostSettings.CostType(1) = optobjCostTypeEnum.optobjCostTypeFlowVolume
+        SetCostReportDefault(OutputData, -1, 0)
+        SetOutputCostUnits(-1, 0)
+        PipeObj(1).OptimizeFlag = optlevelEnum.optlevelCostReportOnly
+        FORMMDI.MNU_AnalysisRun()
+        Assert.Empty(Dialogs.Messages)
+        ' The directions give way to the general information, which ends with the cost total.
+        Assert.False(FORMOutput.LBL_Directions.Visible)
+        Assert.True(FORMOutput.TAB_GeneralOutput.Visible)
+        Dim Lines As List(Of String) = FORMOutput.LST_GeneralOutput.Items.Cast(Of Object).Select(Function(o) o.ToString()).ToList()
+        Assert.Contains(Lines, Function(l) l.StartsWith("Mass Flow Rate Tolerance"))
+        Assert.Equal("Total of All Model Costs = 2  feet3", Lines.Last())
+        Assert.True(FORMOutput.TAB_GeneralOutput.TabPages.Contains(FORMOutput.GRD_CostReport.Parent))
+    End Sub
+
+    <Fact>
     Public Sub SampleModelRunsWithMassBalanceAtEveryJunction()
         ' The sample model ships beside the program.
         Dialogs.AnswerFile(IO.Path.Combine(IO.Path.GetDirectoryName(GetType(MDI_Form).Assembly.Location), "Sample.aro"))
