@@ -891,9 +891,20 @@ Friend Class CJctBranch
     Public Sub TransferSolverValuesToUser(ByRef solverValueType As solverValueTypeEnum, Optional ByRef GSCParameter As Integer = 0, Optional ByRef ResetFlag As Boolean = False)
     End Sub
 
+    ''' <summary>
+    ''' A goal seek variable's solver value (SolverValue) and the same in the junction's own units:
+    ''' parameter 0 the imposed flow.
+    ''' </summary>
     Public Function GetSolverValueInUserUnits(ByRef solverValueType As solverValueTypeEnum, Optional ByRef GSCParameter As Integer = 0, Optional ByRef ReturnUnits As String = "", Optional ByRef SolverValue As Single = 0) As Single
         ReturnUnits = ""
         GetSolverValueInUserUnits = 0
+        If solverValueType <> solverValueTypeEnum.solverValueTypeGSC Then Exit Function
+        Select Case GSCParameter
+            Case 0
+                SolverValue = BoundaryFlowSolver
+                If UnitsExist(BoundaryFlowUnits) Then GetSolverValueInUserUnits = SolverValue * Convert_from_lbm_s(BoundaryFlowUnits)
+                ReturnUnits = BoundaryFlowUnits
+        End Select
     End Function
 
     Public Sub New()

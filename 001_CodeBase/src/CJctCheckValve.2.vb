@@ -163,6 +163,66 @@ Partial Friend Class CJctCheckValve
         'nothing to do at runtime
     End Sub
 
+    ''' <summary>
+    ''' Goal seek parameter 0 (loss value) or 1 (CdA): the user value is saved and replaced by the
+    ''' solver value, and a call with ResetFlag True puts the saved value back.
+    ''' </summary>
+    Public Sub TransferSolverValuesToUser(ByRef solverValueType As solverValueTypeEnum, Optional ByRef GSCParameter As Integer = 0, Optional ByRef ResetFlag As Boolean = False)
+        If solverValueType = solverValueTypeEnum.solverValueTypeAll Or solverValueType = solverValueTypeEnum.solverValueTypeGSC Then
+            Select Case GSCParameter
+                Case 0
+                    If ResetFlag = False Then
+                        mvarStoredLossValueUser = LossValueUser
+                        LossValueUser = GetSolverValueInUserUnits(solverValueTypeEnum.solverValueTypeGSC, GSCParameter)
+                    Else
+                        LossValueUser = mvarStoredLossValueUser
+                    End If
+                Case 1
+                    If ResetFlag = False Then
+                        mvarStoredRestrictedArea = RestrictedArea
+                        RestrictedArea = GetSolverValueInUserUnits(solverValueTypeEnum.solverValueTypeGSC, GSCParameter)
+                    Else
+                        RestrictedArea = mvarStoredRestrictedArea
+                    End If
+            End Select
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Puts a goal seek value (in solver units) where UpdateDesignVariables puts it: parameter 0 the
+    ''' solver loss value, 1 the parent junction's CdA.
+    ''' </summary>
+    Public Sub TransferXTSAndGSCValuesToSolver(ByRef solverValueType As solverValueTypeEnum, Optional ByRef GSCParameter As Integer = 0, Optional ByRef ValueToSet As Single = 0)
+        If solverValueType = solverValueTypeEnum.solverValueTypeAll Or solverValueType = solverValueTypeEnum.solverValueTypeGSC Then
+            Select Case GSCParameter
+                Case 0
+                    SetSolverLossValue(ValueToSet)
+                Case 1
+                    JctObj(ParentJctIndex).CdASolverSet(ValueToSet)
+            End Select
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' A goal seek variable's solver value (SolverValue) and the same in the junction's own units:
+    ''' parameter 0 the loss value (no units), 1 the CdA in RestrictedAreaUnits.
+    ''' </summary>
+    Public Function GetSolverValueInUserUnits(ByRef solverValueType As solverValueTypeEnum, Optional ByRef GSCParameter As Integer = 0, Optional ByRef ReturnUnits As String = "", Optional ByRef SolverValue As Single = 0) As Single
+        ReturnUnits = ""
+        GetSolverValueInUserUnits = 0
+        If solverValueType <> solverValueTypeEnum.solverValueTypeGSC Then Exit Function
+        Select Case GSCParameter
+            Case 0
+                SolverValue = mvarSolverLossValue
+                GetSolverValueInUserUnits = SolverValue
+                ReturnUnits = "None"
+            Case 1
+                SolverValue = CSng(JctObj(ParentJctIndex).CdASolver(False))
+                If UnitsExist(RestrictedAreaUnits) Then GetSolverValueInUserUnits = SolverValue * Convert_From_Feet_Squared(RestrictedAreaUnits)
+                ReturnUnits = RestrictedAreaUnits
+        End Select
+    End Function
+
     '=============================================================================================
     'externl data movement methods
     '=============================================================================================

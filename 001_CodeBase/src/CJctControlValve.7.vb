@@ -555,6 +555,31 @@ Partial Friend Class CJctControlValve
   End Sub
 
 
+  Private Sub Class_Initialize_Renamed()
+    JctTypeName = JunctionTypeText(9)
+    mvarMaxNumPipes = 2
+    mvarNumMDParameters = 0
+    JctTypeVerNum = 8
+  End Sub
+
+  Public Sub New()
+    MyBase.New()
+    ' Each event array starts with the two slots 0 and 1, as ParseJctTypeData reads them.
+    ReDim mvarTransientData(1)
+    ReDim mvarRepeatTransient(1)
+    ReDim mvarEventParameter(1)
+    ReDim mvarEventOperator(1)
+    ReDim mvarEventValue(1)
+    ReDim mvarEventValueUnits(1)
+    ReDim mvarEventFirstLocation(1)
+    ReDim mvarEventFirstObject(1)
+    ReDim mvarEventSecondLocation(1)
+    ReDim mvarEventSecondObject(1)
+    ReDim mvarEventFirstObjectIndex(1)
+    ReDim mvarEventSecondObjectIndex(1)
+    Class_Initialize_Renamed()
+  End Sub
+
   ''' <summary>
   ''' JctName, MaxNumPipes and SpcCond are outputs written through ByRef, not inputs. This also
   ''' creates the open-percent and transient data sets that ParseJctTypeData needs.

@@ -765,9 +765,28 @@ Friend Class CJctScreen
     Public Sub TransferSolverValuesToUser(ByRef solverValueType As solverValueTypeEnum, Optional ByRef GSCParameter As Integer = 0, Optional ByRef ResetFlag As Boolean = False)
     End Sub
 
+    ''' <summary>
+    ''' A goal seek variable's solver value (SolverValue) and the same in the junction's own units:
+    ''' parameter 0 the open area, 1 the loss factor, 2 the CdA.
+    ''' </summary>
     Public Function GetSolverValueInUserUnits(ByRef solverValueType As solverValueTypeEnum, Optional ByRef GSCParameter As Integer = 0, Optional ByRef ReturnUnits As String = "", Optional ByRef SolverValue As Single = 0) As Single
         ReturnUnits = ""
         GetSolverValueInUserUnits = 0
+        If solverValueType <> solverValueTypeEnum.solverValueTypeGSC Then Exit Function
+        Select Case GSCParameter
+            Case 0
+                SolverValue = FlowAreaSolver
+                If UnitsExist(FlowAreaUnits) Then GetSolverValueInUserUnits = SolverValue * Convert_From_Feet_Squared(FlowAreaUnits)
+                ReturnUnits = FlowAreaUnits
+            Case 1
+                SolverValue = mvarSolverLossValue
+                GetSolverValueInUserUnits = SolverValue
+                ReturnUnits = "None"
+            Case 2
+                SolverValue = CSng(JctObj(ParentJctIndex).CdASolver(False))
+                If UnitsExist(RestrictedAreaUnits) Then GetSolverValueInUserUnits = SolverValue * Convert_From_Feet_Squared(RestrictedAreaUnits)
+                ReturnUnits = RestrictedAreaUnits
+        End Select
     End Function
 
     Public Sub New()

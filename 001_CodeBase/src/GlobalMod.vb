@@ -415,9 +415,9 @@ Partial Module GlobalMod
     End Enum
 
     Public Enum optCVValveTypeEnum
-        optCVFlowControl = 0
-        optCVPressureReducing = 1
-        optCVPressureSustaining = 2
+        optCVPressureReducing = 0
+        optCVPressureSustaining = 1
+        optCVFlowControl = 2
         optCVBackPressure = 3
     End Enum
 
@@ -479,8 +479,8 @@ Partial Module GlobalMod
     End Enum
 
     Public Enum optControlTypeEnum
-        optCTFlow = 0
-        optCTVolumetricFlow = 1
+        optCTVolumetricFlow = 0
+        optCTFlow = 1
     End Enum
 
     Public Enum optPumpTypeEnum

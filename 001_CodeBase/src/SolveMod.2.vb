@@ -203,6 +203,8 @@ Partial Module SolveMod
                 Case JctOutputParameters.OUT_JCT_PAMBIENT_IN : Kind = ValueKindEnum.kPressure : Return GetPAmbientAt(PressureAmbientLocationEnum.UseElevation, 0, 0, CSng(z1), 0)
                 Case JctOutputParameters.OUT_JCT_PAMBIENT_OUT : Kind = ValueKindEnum.kPressure : Return GetPAmbientAt(PressureAmbientLocationEnum.UseElevation, 0, 0, CSng(z2), 0)
                 Case JctOutputParameters.OUT_JCT_SOLUTION_STATUS, JctOutputParameters.OUT_JCT_SPECIAL_COND : Return JctObj(j).SpecialConditionSolver
+                'a control valve: 0 controlling, 1 failed on its inlet side, 2 on its outlet side (ControlValveFlow)
+                Case JctOutputParameters.OUT_JCT_STATE : If JctObj(j).JctType = JunctionTypeEnum.CONTROL_VALVE Then Return JctObj(j).JControlValve.SolverFailureState Else Return 0
                 Case Else
                     Return 0
             End Select
@@ -302,7 +304,10 @@ Partial Module SolveMod
                     Case valvesumOutputEnum.valvesumMassFlow : V = JctValue(j, JctOutputParameters.OUT_JCT_M_THRU, Kind)
                     Case valvesumOutputEnum.valvesumDP : V = JctValue(j, JctOutputParameters.OUT_JCT_DPO, Kind)
                     Case valvesumOutputEnum.valvesumDH : V = JctValue(j, JctOutputParameters.OUT_JCT_DH, Kind)
-                    Case valvesumOutputEnum.valvesumPInlet : V = JctValue(j, JctOutputParameters.OUT_JCT_PO_IN, Kind)
+                    Case valvesumOutputEnum.valvesumPInlet : V = JctValue(j, JctOutputParameters.OUT_JCT_P_IN, Kind)
+                    Case valvesumOutputEnum.valvesumPOutlet : V = JctValue(j, JctOutputParameters.OUT_JCT_P_OUT, Kind)
+                    Case valvesumOutputEnum.valvesumDPStatic : V = JctValue(j, JctOutputParameters.OUT_JCT_DP, Kind)
+                    Case valvesumOutputEnum.valvesumState : V = JctValue(j, JctOutputParameters.OUT_JCT_STATE, Kind)
                     Case valvesumOutputEnum.valvesumK : V = JctResults(j).K
                 End Select
             End If

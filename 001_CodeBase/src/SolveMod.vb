@@ -98,6 +98,11 @@ Module SolveMod
     Private Const GC As Double = 32.174 'lbm-ft/lbf-s2
     Private Const R_UNIVERSAL As Double = 1545.349 'ft-lbf/lbmol-R
     Private Const FT_LBF_PER_BTU As Double = 778.169
+    ''' <summary>
+    ''' Flow (lbm/sec) per psi of a control valve holding its set pressure: the held pressure
+    ''' settles flow / CV_CONDUCTANCE psi off the set point.
+    ''' </summary>
+    Private Const CV_CONDUCTANCE As Double = 1000.0
 
     Public SolverError As SolverErrorEnum
     ''' <summary>The message of the last run that failed (empty after a good run).</summary>
@@ -158,7 +163,7 @@ Module SolveMod
     Private JctNodeOut() As Integer
 
     Private NumElems As Integer
-    Private ElemKind() As Integer '1 = pipe, 2 = junction loss, 3 = pump or compressor
+    Private ElemKind() As Integer '1 = pipe, 2 = junction loss, 3 = pump or compressor, 4 = control valve
     Private ElemObj() As Integer
     Private ElemFrom() As Integer
     Private ElemTo() As Integer
@@ -166,6 +171,7 @@ Module SolveMod
     Private ElemArea() As Double
     Private ElemMdot() As Double
     Private ElemFf() As Double
+    Private ElemState() As Integer 'control valve state that the element's end pressures call for (ControlValveFlow)
     Private PipeElem() As Integer
 
     Private NumLegs As Integer
@@ -455,9 +461,10 @@ Module SolveMod
 
     ''' <summary>
     ''' Builds nodes and elements. Each junction has one node; a junction with two pipes and a
-    ''' loss (valve) or a pump (curve or fixed flow) gets a second node so that its loss or pump
-    ''' is an element between its inlet and outlet side. Tanks and assigned-pressure junctions
-    ''' fix their node pressure; assigned-flow junctions add an external flow.
+    ''' loss (valve), a pump (curve or fixed flow) or a control valve (PRV, PSV, FCV) gets a second
+    ''' node so that its loss, pump or valve is an element between its inlet and outlet side.
+    ''' Tanks and assigned-pressure junctions fix their node pressure; assigned-flow junctions add
+    ''' an external flow.
     ''' </summary>
     Private Function BuildNetwork(ByRef Msg As String) As Boolean
         Dim j, p, n, e As Integer
@@ -488,6 +495,7 @@ Module SolveMod
         ReDim ElemArea(MaxPipeIndex + MaxJctIndex + 1)
         ReDim ElemMdot(MaxPipeIndex + MaxJctIndex + 1)
         ReDim ElemFf(MaxPipeIndex + MaxJctIndex + 1)
+        ReDim ElemState(MaxPipeIndex + MaxJctIndex + 1)
         ReDim PipeElem(MaxPipeIndex)
         NumNodes = 0
         NumElems = 0
@@ -540,7 +548,9 @@ Module SolveMod
             If NodeFixed(JctNodeIn(j)) Then Continue For
             K = JunctionLossK(j)
             Dim IsPump As Boolean = JctObj(j).JctType = JunctionTypeEnum.PUMP AndAlso JctObj(j).JPump.PumpType <= 2
-            If K > 0 Or IsPump Or JctObj(j).SpecialConditionSolver > 0 Then
+            'pressure reducing, pressure sustaining and flow control valves
+            Dim IsControl As Boolean = JctObj(j).JctType = JunctionTypeEnum.CONTROL_VALVE AndAlso JctObj(j).JControlValve.ValveType <= 2
+            If K > 0 Or IsPump Or IsControl Or JctObj(j).SpecialConditionSolver > 0 Then
                 InPipe = JctObj(j).PipeIndex(1)
                 OutPipe = JctObj(j).PipeIndex(2)
                 If PipeObj(OutPipe).DownstreamJctIndex = j And PipeObj(InPipe).UpstreamJctIndex = j Then
@@ -554,7 +564,7 @@ Module SolveMod
                 'the second node belongs to the outlet pipe
                 If JctObj(j).SpecialConditionSolver <= 0 Then
                     NumElems += 1
-                    ElemKind(NumElems) = If(IsPump, 3, 2)
+                    ElemKind(NumElems) = If(IsPump, 3, If(IsControl, 4, 2))
                     ElemObj(NumElems) = j
                     ElemFrom(NumElems) = JctNodeIn(j)
                     ElemTo(NumElems) = JctNodeOut(j)
@@ -662,8 +672,9 @@ Module SolveMod
     ''' <summary>
     ''' Loss factor K of a two-pipe junction, referenced to the smaller connected pipe area. Valves
     ''' and check valves give K directly or through Cv or Kv (K = 891 d^4 / Cv^2 with d in inches);
-    ''' area changes and heat exchangers with a loss coefficient give their solver loss value. Other
-    ''' junction types join their pipes without a loss.
+    ''' area changes and heat exchangers with a loss coefficient give their solver loss value, a
+    ''' control valve its fully open K (FullyOpenK). Other junction types join their pipes without
+    ''' a loss.
     ''' </summary>
     Private Function JunctionLossK(ByVal j As Integer) As Double
         Dim K As Double = 0
@@ -700,6 +711,8 @@ Module SolveMod
                         Case Else
                             K = .JCheckValve.LossValue(diaChangeEnum.diaSolver)
                     End Select
+                Case JunctionTypeEnum.CONTROL_VALVE
+                    K = .JControlValve.FullyOpenK(j, 0)
                 Case JunctionTypeEnum.AREA_CHANGE
                     K = .JAreaChange.LossValue(diaChangeEnum.diaSolver)
                 Case JunctionTypeEnum.HEAT_EXCH
@@ -794,7 +807,8 @@ Module SolveMod
     ''' fittings, acceleration and the weight of the gas:
     '''   Pa^2 - Pb^2 - 2 Pm^2 dz/(R T) = (G^2 R T / gc) (f L/D + K + 2 ln(Pup/Pdown)),  G = mdot / A
     ''' with the friction factor iterated on the Reynolds number. A junction loss uses
-    ''' dP = K G^2 / (2 rho_up gc); a pump gives its flow by PumpFlow.
+    ''' dP = K G^2 / (2 rho_up gc); a pump gives its flow by PumpFlow, a control valve by
+    ''' ControlValveFlow from the flow of its fully open loss (a steep line when it has none).
     ''' </summary>
     Private Function ElementFlow(ByVal e As Integer, ByVal Pa As Double, ByVal Pb As Double, ByRef Ff As Double) As Double
         Dim PaF, PbF, PmF, S, Den, Tup, Mdot, MdotOld, Re, Mu, D, L, Eps, A, Dz, RhoUp As Double
@@ -807,17 +821,21 @@ Module SolveMod
         PaF = Math.Max(Pa, 0.0001) * 144
         PbF = Math.Max(Pb, 0.0001) * 144
 
-        If ElemKind(e) = 2 Then
-            If ElemK(e) <= 0 Then Return 0
-            If PaF >= PbF Then
+        If ElemKind(e) = 2 Or ElemKind(e) = 4 Then
+            If ElemK(e) <= 0 Then
+                Mdot = 0
+                If ElemKind(e) = 4 Then Mdot = CV_CONDUCTANCE * (Pa - Pb)
+            ElseIf PaF >= PbF Then
                 Tup = NodeT(ElemFrom(e))
                 RhoUp = PaF / (FluidRg * Tup)
-                Return A * Math.Sqrt(2 * RhoUp * GC * (PaF - PbF) / ElemK(e))
+                Mdot = A * Math.Sqrt(2 * RhoUp * GC * (PaF - PbF) / ElemK(e))
             Else
                 Tup = NodeT(ElemTo(e))
                 RhoUp = PbF / (FluidRg * Tup)
-                Return -A * Math.Sqrt(2 * RhoUp * GC * (PbF - PaF) / ElemK(e))
+                Mdot = -A * Math.Sqrt(2 * RhoUp * GC * (PbF - PaF) / ElemK(e))
             End If
+            If ElemKind(e) = 4 Then Return ControlValveFlow(e, Pa, Pb, Mdot)
+            Return Mdot
         End If
 
         With PipeObj(ElemObj(e))
@@ -859,6 +877,68 @@ Module SolveMod
         Next Iter
 
         Return Sgn * Mdot
+    End Function
+
+    ''' <summary>
+    ''' Mass flow (lbm/sec) through the control valve of element e for the stagnation pressures Pa
+    ''' at its inlet and Pb at its outlet (psia) and the flow MOpen of the fully open valve. While
+    ''' it controls (SolverFailureState 0), a pressure reducing valve (ValveType 0) passes
+    ''' CV_CONDUCTANCE * (set point - Pb), which holds its outlet at the set point, a pressure
+    ''' sustaining valve (1) passes CV_CONDUCTANCE * (Pa - set point), which holds its inlet, and a
+    ''' flow control valve (2) its set flow (ControlType 1 mass, 0 volumetric at the inlet
+    ''' density), at most MOpen. A static set point (Stagnation not 0) is held as the stagnation
+    ''' pressure of the connected pipe's end at that pipe's last flow. A valve that has failed on
+    ''' its inlet (1) or outlet (2) side takes that side's failure action (FailureActionInletSolver,
+    ''' FailureActionOutletSolver: 0 open fully, else closed), or by default closes when its
+    ''' controlled side (PRV outlet, PSV inlet) is beyond the set point and opens fully when the
+    ''' set point is out of reach. ElemState(e) is the state these pressures call for: failed on
+    ''' the controlled side when the controlled flow is negative, on the other side (FCV inlet)
+    ''' when it is more than MOpen, else 0.
+    ''' </summary>
+    Private Function ControlValveFlow(ByVal e As Integer, ByVal Pa As Double, ByVal Pb As Double, ByVal MOpen As Double) As Double
+        Dim j As Integer = ElemObj(e)
+        Dim n, k, p, Side As Integer
+        Dim PSet, MSet, PStatic, TStatic, Rho, V, Mach, Sonic As Double
+
+        With JctObj(j).JControlValve
+            If .ValveType = 2 Then
+                If .ControlType = 1 Then
+                    MSet = .FlowControlSolver
+                Else
+                    MSet = .FlowControlVolFlow(diaChangeEnum.diaSolver) * Math.Max(Pa, 0.0001) * 144 / (FluidRg * NodeT(ElemFrom(e)))
+                End If
+                n = ElemTo(e)
+            Else
+                n = If(.ValveType = 1, ElemFrom(e), ElemTo(e))
+                PSet = .PressureControlSolver
+                If .Stagnation <> 0 Then
+                    For k = 1 To 2
+                        p = JctObj(j).PipeIndex(k)
+                        If PipeEndNode(p, j) = n And PipeElem(p) > 0 Then Call StaticState(ElemMdot(PipeElem(p)), PipeObj(p).Area(diaChangeEnum.diaSolver), NodeP(n), NodeT(n), PStatic, TStatic, Rho, V, Mach, Sonic)
+                    Next k
+                    If PStatic > 0 Then PSet = PSet * NodeP(n) / PStatic
+                End If
+                If .ValveType = 0 Then MSet = CV_CONDUCTANCE * (PSet - Pb) Else MSet = CV_CONDUCTANCE * (Pa - PSet)
+            End If
+
+            'the controlled side is n: 1 inlet, 2 outlet
+            Side = If(n = ElemFrom(e), 1, 2)
+            If MSet < 0 Then
+                ElemState(e) = Side
+            ElseIf MOpen < MSet Then
+                ElemState(e) = 3 - Side
+            Else
+                ElemState(e) = 0
+            End If
+
+            If .SolverFailureState = 0 Then Return Math.Min(MOpen, MSet)
+            If .UseDefaultFailureAction Then
+                If .SolverFailureState = Side Then Return 0
+            ElseIf If(.SolverFailureState = 1, .FailureActionInletSolver, .FailureActionOutletSolver) <> 0 Then
+                Return 0
+            End If
+            Return MOpen
+        End With
     End Function
 
     ''' <summary>
@@ -913,7 +993,8 @@ Module SolveMod
     ''' differences, and a damped pressure correction; then the stagnation temperatures are
     ''' updated by an energy balance. Converged when the largest relative pressure change is
     ''' within the pressure tolerance and the largest node imbalance, relative to the flow through
-    ''' the node, is within the flow tolerance (SolutionData).
+    ''' the node, is within the flow tolerance (SolutionData), and every control valve is in the
+    ''' state that the converged pressures call for (ElemState; else it goes on in that state).
     ''' </summary>
     Private Sub SolveNetwork(ByVal ShowProgress As Boolean)
         Dim NumEqn, i, n, e, Iter, MaxIter As Integer
@@ -923,6 +1004,7 @@ Module SolveMod
         Dim dmA, dmB, h, Ff, Scale, MaxRelDP, MaxRelRes, RelTolP, RelTolF, Relax As Double
         Dim NodeThru() As Double
         Dim MaxRelDPNode, MaxRelResNode As Integer
+        Dim StateChanged As Boolean
 
         NumEqn = 0
         For n = 1 To NumNodes
@@ -1063,9 +1145,19 @@ Module SolveMod
                 For e = 1 To NumElems
                     ElemMdot(e) = ElementFlow(e, NodeP(ElemFrom(e)), NodeP(ElemTo(e)), ElemFf(e))
                 Next e
-                Call BalanceEnergy()
-                SolverConverged = True
-                Exit Sub
+                'a control valve not in the state that these pressures call for goes on in that state
+                StateChanged = False
+                For e = 1 To NumElems
+                    If ElemKind(e) = 4 AndAlso ElemState(e) <> JctObj(ElemObj(e)).JControlValve.SolverFailureState Then
+                        JctObj(ElemObj(e)).JControlValve.SolverFailureState = ElemState(e)
+                        StateChanged = True
+                    End If
+                Next e
+                If Not StateChanged Then
+                    Call BalanceEnergy()
+                    SolverConverged = True
+                    Exit Sub
+                End If
             End If
         Next Iter
 
@@ -1287,6 +1379,16 @@ Module SolveMod
                         End If
                     Else
                         MOut -= m
+                        'static state at the start of the pipe leaving a two-node junction
+                        If m < 0 And JctNodeOut(j) <> JctNodeIn(j) Then
+                            If PipeObj(pp).UpstreamJctIndex = j Then
+                                .PStaticOut = PipeResults(pp).PStatic1
+                                .TStaticOut = PipeResults(pp).TStatic1
+                            Else
+                                .PStaticOut = PipeResults(pp).PStatic2
+                                .TStaticOut = PipeResults(pp).TStatic2
+                            End If
+                        End If
                     End If
                 Next k
                 .MdotNet = MOut - MIn

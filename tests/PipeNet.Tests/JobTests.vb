@@ -339,6 +339,146 @@ Public Class JobTests
         Assert.True(FORMOutput.TAB_GeneralOutput.TabPages.Contains(FORMOutput.GRD_CostReport.Parent))
     End Sub
 
+    ' Air from 15.7 psia through two 5 ft pipes (0.05 ft across) and a check valve (K 1) into 14.7
+    ' psia carries 0.0228 lbm/sec; goal seek on the check valve's loss for 0.018 lbm/sec finds K 4.11,
+    ' and the variable keeps the loss the solver found.
+    <Fact>
+    Public Sub GoalSeekKeepsTheCheckValveLossItSolvedFor()
+        Dim Api As New AFTAPI.AFTAPIService
+        Assert.Equal("", Api.AFTAPIAddJctByCoords(JunctionTypeEnum.PRESSURE_KNOWN, 1, 100, 100))
+        Assert.Equal("", Api.AFTAPIAddJctByCoords(JunctionTypeEnum.CHECK_VALVE, 2, 300, 100))
+        Assert.Equal("", Api.AFTAPIAddJctByCoords(JunctionTypeEnum.PRESSURE_KNOWN, 3, 500, 100))
+        Assert.Equal("", Api.AFTAPIAddPipe(1, 1, 2))
+        Assert.Equal("", Api.AFTAPIAddPipe(2, 2, 3))
+        AutoConnectAll(False)
+        For Each Jct As Object() In {New Object() {1, 15.7!}, New Object() {3, 14.7!}}
+            With JctObj(JctIndexFromTag(CInt(Jct(0))))
+                .JPresKnown.Pressure = CSng(Jct(1))
+                .JPresKnown.PressureUnits = "psia"
+                .JPresKnown.Temperature = 68
+                .JPresKnown.TemperatureUnits = "deg. F"
+                .IsJctDefined(False, False)
+            End With
+        Next
+        Dim J As Integer = JctIndexFromTag(2)
+        JctObj(J).JCheckValve.LossType = 1
+        JctObj(J).JCheckValve.LossValueUser = 1
+        JctObj(J).IsJctDefined(False, False)
+        For p As Integer = 1 To 2
+            With PipeObj(p)
+                .LengthUnits = "feet"
+                .AddLengthSegment(5)
+                .IDUnits = "feet"
+                .ID = 0.05
+                .IsPipeDefined(True)
+            End With
+        Next
+        ReDim SystemData.ProjectFluid(1)
+        SystemData.ProjectFluid(1) = New CFluid
+        SystemData.ProjectFluid(1).FluidName = "air"
+        SystemData.NumberOfProjectFluids = 1
+        SetModelStatus(False, True, False)
+        FORMMDI.gscAccess = gscAccessEnum.gscAccessUse
+        Dialogs.Answer(Of GSCForm)(
+            Sub(f)
+                f.BTN_NewVariable.PerformClick()
+                f.GRD_Variables.TextMatrix(1, 3) = JunctionTypeText(JunctionTypeEnum.CHECK_VALVE)
+                f.GRD_Variables.TextMatrix(1, 4) = JctObj(J).NumberAndName(True, 1, False)
+                f.GRD_Variables.TextMatrix(1, 5) = "Loss Value"
+                f.TAB_Specs.SelectedTab = f.TAB_Goals
+                f.BTN_NewGoal.PerformClick()
+                f.GRD_Goals.TextMatrix(1, 6) = "0.018"
+                f.GRD_Goals.TextMatrix(1, 7) = "lbm/sec"
+                f.BTN_OK.PerformClick()
+            End Sub)
+        FORMMDI.MNU_AnalysisGSC()
+        FORMMDI.MNU_AnalysisRun()
+        Assert.Empty(Dialogs.Messages)
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(PipeResults(1).Mdot, 0.01782, 0.01818)
+        With GSCManager.VariableObj(1)
+            Assert.InRange(.VariableValueSolver, 4.0!, 4.2!)
+            Assert.Equal(JctObj(J).JCheckValve.LossValue(diaChangeEnum.diaSolver), .VariableValueSolver)
+            Assert.Equal(.VariableValueSolver, .VariableValueUser)
+        End With
+    End Sub
+
+    ' Air at 68 deg. F from 20 psia through pipe 1 (100 ft, 0.1 ft across), a control valve and
+    ' pipe 2 (the same) into 14.7 psia. A pressure reducing valve set to 16 psia (stagnation)
+    ' leaves pipe 2 from 16 to 14.7 psia. Isothermal turbulent flow in a smooth pipe:
+    '   P1^2 - P2^2 = (G^2 R T / gc) (f L/D + 2 ln(P1/P2)), P1 = 2304, P2 = 2116.8 lbf/ft2,
+    '   P1^2 - P2^2 = 827600, R T = 53.35 x 527.67 = 28150, f = 0.0204 (Re = 5.6E4), f L/D = 20.4,
+    '   2 ln(P1/P2) = 0.17, G^2 = 827600 x 32.174 / (28150 x 20.57) = 46.0, G = 6.78 lbm/s-ft2,
+    '   mdot = G pi D^2/4 = 6.78 x 0.007854 = 0.0533 lbm/s (the open valve would pass 0.0846).
+    ' A flow control valve set to 0.03 lbm/s makes both pipes carry it.
+    <Fact>
+    Public Sub ControlValveHoldsItsSetPressureOrFlow()
+        Dim Api As New AFTAPI.AFTAPIService
+        Assert.Equal("", Api.AFTAPIAddJctByCoords(JunctionTypeEnum.PRESSURE_KNOWN, 1, 100, 100))
+        Assert.Equal("", Api.AFTAPIAddJctByCoords(JunctionTypeEnum.CONTROL_VALVE, 2, 300, 100))
+        Assert.Equal("", Api.AFTAPIAddJctByCoords(JunctionTypeEnum.PRESSURE_KNOWN, 3, 500, 100))
+        Assert.Equal("", Api.AFTAPIAddPipe(1, 1, 2))
+        Assert.Equal("", Api.AFTAPIAddPipe(2, 2, 3))
+        AutoConnectAll(False)
+        For Each Jct As Object() In {New Object() {1, 20.0!}, New Object() {3, 14.7!}}
+            With JctObj(JctIndexFromTag(CInt(Jct(0))))
+                .JPresKnown.Pressure = CSng(Jct(1))
+                .JPresKnown.PressureUnits = "psia"
+                .JPresKnown.Temperature = 68
+                .JPresKnown.TemperatureUnits = "deg. F"
+                .IsJctDefined(False, False)
+            End With
+        Next
+        For p As Integer = 1 To 2
+            With PipeObj(p)
+                .LengthUnits = "feet"
+                .AddLengthSegment(100)
+                .IDUnits = "feet"
+                .ID = 0.1
+                .IsPipeDefined(True)
+            End With
+        Next
+        ReDim SystemData.ProjectFluid(1)
+        SystemData.ProjectFluid(1) = New CFluid
+        SystemData.ProjectFluid(1).FluidName = "air"
+        SystemData.NumberOfProjectFluids = 1
+        Dim j As Integer = JctIndexFromTag(2)
+        ' What the control valve window's OK leaves for a PRV holding 16 psia stagnation, no loss.
+        With JctObj(j).JControlValve
+            .ValveType = 0
+            .ControlType = 1
+            .ControlValue = 16
+            .ControlUnits = "psia"
+            .Stagnation = 0
+            .LossType = -1
+        End With
+        Assert.True(JctObj(j).IsJctDefined(False, False))
+        SetModelStatus(False, True, False)
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.True(SolverConverged, SolverMessage)
+        Dim POut(), State() As Double
+        GetJctOutputVars(POut, JctOutputParameters.OUT_JCT_PO_OUT, "psia")
+        GetJctOutputVars(State, JctOutputParameters.OUT_JCT_STATE)
+        Assert.InRange(POut(j), 15.999, 16.001)
+        Assert.Equal(0, State(j))
+        Assert.InRange(PipeResults(2).Mdot, 0.0533 * 0.99, 0.0533 * 1.01)
+        Assert.InRange(PipeResults(1).Mdot, PipeResults(2).Mdot * 0.999999, PipeResults(2).Mdot * 1.000001)
+
+        ' The same valve as a flow control valve of 0.03 lbm/s.
+        With JctObj(j).JControlValve
+            .ValveType = 2
+            .ControlValue = 0.03
+            .ControlUnits = "lbm/sec"
+        End With
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(PipeResults(1).Mdot, 0.03 * 0.999999, 0.03 * 1.000001)
+        Assert.InRange(PipeResults(2).Mdot, 0.03 * 0.999999, 0.03 * 1.000001)
+    End Sub
+
     <Fact>
     Public Sub SampleModelRunsWithMassBalanceAtEveryJunction()
         ' The sample model ships beside the program.
