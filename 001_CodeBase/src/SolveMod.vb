@@ -993,7 +993,8 @@ Module SolveMod
     ''' differences, and a damped pressure correction; then the stagnation temperatures are
     ''' updated by an energy balance. Converged when the largest relative pressure change is
     ''' within the pressure tolerance and the largest node imbalance, relative to the flow through
-    ''' the node, is within the flow tolerance (SolutionData), and every control valve is in the
+    ''' the node (or to 1E-10 lbm/sec over the tolerance, the flow ElementFlow resolves, when that
+    ''' is larger), is within the flow tolerance (SolutionData), and every control valve is in the
     ''' state that the converged pressures call for (ElemState; else it goes on in that state).
     ''' </summary>
     Private Sub SolveNetwork(ByVal ShowProgress As Boolean)
@@ -1072,7 +1073,8 @@ Module SolveMod
             For n = 1 To NumNodes
                 If NodeEqn(n) > 0 Then
                     Scale = NodeThru(n) / 2
-                    If Scale < 0.000000001 Then Scale = 0.000000001
+                    'ElementFlow finds flows to 1E-10 lbm/sec: a smaller imbalance (a dead end) is converged
+                    If Scale < 0.0000000001 / RelTolF Then Scale = 0.0000000001 / RelTolF
                     If Math.Abs(Res(NodeEqn(n))) / Scale > MaxRelRes Then
                         MaxRelRes = Math.Abs(Res(NodeEqn(n))) / Scale
                         MaxRelResNode = n

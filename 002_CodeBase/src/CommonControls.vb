@@ -218,6 +218,9 @@ DoReturn:
         Dim Location As Long
         Dim OutputString As String
         Dim LocalString As String
+        ' A bound AFTListBox (the main program's InfoForm list) takes its lines as entries of its
+        ' list; a plain list box takes the strings themselves.
+        Dim AFTList1 As AFTListBox = TryCast(List1, AFTListBox)
 
         LocalString = ""
 
@@ -235,7 +238,7 @@ DoReturn:
             'If Location=1, the string LocalString begins with vbCrLf characters
 
             If AllowBlankLines Or (Len(Trim(OutputString)) > 0) Then
-                List1.Items.Add(OutputString)
+                If AFTList1 IsNot Nothing Then AFTList1.AFTListAdd(OutputString) Else List1.Items.Add(OutputString)
             End If
 
             'Delete these characters from the string LocalString.
@@ -249,7 +252,7 @@ DoReturn:
         Loop
 
         If AllowBlankLines Or (Len(Trim(LocalString)) > 0) Then
-            List1.Items.Add(LocalString)
+            If AFTList1 IsNot Nothing Then AFTList1.AFTListAdd(LocalString) Else List1.Items.Add(LocalString)
         End If
 
     End Sub

@@ -479,6 +479,84 @@ Public Class JobTests
         Assert.InRange(PipeResults(2).Mdot, 0.03 * 0.999999, 0.03 * 1.000001)
     End Sub
 
+    ' An assigned flow junction whose special condition turns its flow off cannot be a goal seek
+    ' variable: OK lists the problem in the information window.
+    <Fact>
+    Public Sub GoalSeekListsAnAssignedFlowVariableWithItsFlowTurnedOff()
+        Dim Api As New AFTAPI.AFTAPIService
+        Assert.Equal("", Api.AFTAPIAddJctByCoords(JunctionTypeEnum.FLOW_KNOWN, 1, 100, 100))
+        Assert.Equal("", Api.AFTAPIAddJctByCoords(JunctionTypeEnum.PRESSURE_KNOWN, 2, 400, 100))
+        Assert.Equal("", Api.AFTAPIAddPipe(1, 1, 2))
+        AutoConnectAll(False)
+        JctObj(JctIndexFromTag(1)).SpecialCondition = 1
+        FORMMDI.gscAccess = gscAccessEnum.gscAccessUse
+        Dim Lines As New List(Of String)
+        Dialogs.Answer(Of GSCForm)(
+            Sub(f)
+                f.BTN_NewVariable.PerformClick()
+                f.TAB_Specs.SelectedTab = f.TAB_Goals
+                f.BTN_NewGoal.PerformClick()
+                f.GRD_Goals.TextMatrix(1, 6) = "0.0006"
+                f.GRD_Goals.TextMatrix(1, 7) = "lbm/sec"
+                f.BTN_OK.PerformClick()
+            End Sub)
+        Dialogs.Answer(Of InfoForm)(
+            Sub(f)
+                For Each Item As Object In f.LST_Info.Items
+                    Lines.Add(f.LST_Info.GetItemText(Item))
+                Next
+                f.BTN_Close.PerformClick()
+            End Sub)
+        FORMMDI.MNU_AnalysisGSC()
+        Assert.Empty(Dialogs.Messages)
+        Assert.Contains("Assigned Flow junction 1 has a special condition and thus does not maintain flow. Cannot use as a GSC variable.", Lines)
+    End Sub
+
+    ' A valve set closed leaves both its pipes without flow: the ends at the valve are dead ends.
+    <Fact>
+    Public Sub ClosedValveLeavesBothPipesWithoutFlow()
+        Dim Api As New AFTAPI.AFTAPIService
+        Assert.Equal("", Api.AFTAPIAddJctByCoords(JunctionTypeEnum.PRESSURE_KNOWN, 1, 100, 100))
+        Assert.Equal("", Api.AFTAPIAddJctByCoords(JunctionTypeEnum.VALVE, 2, 300, 100))
+        Assert.Equal("", Api.AFTAPIAddJctByCoords(JunctionTypeEnum.PRESSURE_KNOWN, 3, 500, 100))
+        Assert.Equal("", Api.AFTAPIAddPipe(1, 1, 2))
+        Assert.Equal("", Api.AFTAPIAddPipe(2, 2, 3))
+        AutoConnectAll(False)
+        For Each Jct As Object() In {New Object() {1, 20.0!}, New Object() {3, 14.7!}}
+            With JctObj(JctIndexFromTag(CInt(Jct(0))))
+                .JPresKnown.Pressure = CSng(Jct(1))
+                .JPresKnown.PressureUnits = "psia"
+                .JPresKnown.Temperature = 68
+                .JPresKnown.TemperatureUnits = "deg. F"
+                .IsJctDefined(False, False)
+            End With
+        Next
+        For p As Integer = 1 To 2
+            With PipeObj(p)
+                .LengthUnits = "feet"
+                .AddLengthSegment(100)
+                .IDUnits = "feet"
+                .ID = 0.1
+                .IsPipeDefined(True)
+            End With
+        Next
+        ReDim SystemData.ProjectFluid(1)
+        SystemData.ProjectFluid(1) = New CFluid
+        SystemData.ProjectFluid(1).FluidName = "air"
+        SystemData.NumberOfProjectFluids = 1
+        JctObj(JctIndexFromTag(2)).SpecialCondition = 1
+        Assert.True(JctObj(JctIndexFromTag(2)).IsJctDefined(False, False))
+        SetModelStatus(False, True, False)
+        SolutionData.MaxIterations = 500
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.Empty(Dialogs.Messages)
+        Assert.InRange(PipeResults(1).Mdot, -0.0000000001, 0.0000000001)
+        Assert.InRange(PipeResults(2).Mdot, -0.0000000001, 0.0000000001)
+    End Sub
+
     <Fact>
     Public Sub SampleModelRunsWithMassBalanceAtEveryJunction()
         ' The sample model ships beside the program.
