@@ -1001,6 +1001,7 @@ Module SolveMod
         Dim NumEqn, i, n, e, Iter, MaxIter As Integer
         Dim Jac(,) As Double
         Dim Res() As Double
+        Dim PrevRes() As Double = Nothing
         Dim dP() As Double
         Dim dmA, dmB, h, Ff, Scale, MaxRelDP, MaxRelRes, RelTolP, RelTolF, Relax As Double
         Dim NodeThru() As Double
@@ -1114,6 +1115,14 @@ Module SolveMod
                         If ToShutOff > 0.01 * ShutOff And StepB - StepA > ToShutOff Then Damp = Math.Min(Damp, 0.5 * ToShutOff / (StepB - StepA))
                     End If
                 Next e
+                'an imbalance that changed sign without getting smaller swings about a dead end
+                '(a square-root flow law there): the step is halved
+                If PrevRes IsNot Nothing Then
+                    For i = 1 To NumEqn
+                        If Res(i) * PrevRes(i) < 0 And Math.Abs(Res(i)) >= Math.Abs(PrevRes(i)) Then Damp = Math.Min(Damp, 0.5)
+                    Next i
+                End If
+                PrevRes = Res
                 Damp = Damp * Relax
                 For n = 1 To NumNodes
                     If NodeEqn(n) > 0 Then

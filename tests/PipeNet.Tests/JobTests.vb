@@ -477,6 +477,18 @@ Public Class JobTests
         Assert.True(SolverConverged, SolverMessage)
         Assert.InRange(PipeResults(1).Mdot, 0.03 * 0.999999, 0.03 * 1.000001)
         Assert.InRange(PipeResults(2).Mdot, 0.03 * 0.999999, 0.03 * 1.000001)
+
+        ' A pressure reducing valve set below the outlet's 14.7 psia closes (its failure action).
+        With JctObj(j).JControlValve
+            .ValveType = 0
+            .ControlValue = 10
+            .ControlUnits = "psia"
+        End With
+        SolutionData.MaxIterations = 500
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(PipeResults(1).Mdot, -0.0000000001, 0.0000000001)
     End Sub
 
     ' An assigned flow junction whose special condition turns its flow off cannot be a goal seek
