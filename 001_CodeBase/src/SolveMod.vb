@@ -304,6 +304,7 @@ Module SolveMod
         Dim Info As Integer
         Dim GetGradient As Boolean
         Dim CallGA As Integer
+        Dim UseGA As Boolean
 
         Call SolveNetwork(ShowProgress)
         If SolverError <> SolverErrorEnum.NO_ERRORS Then Exit Sub
@@ -318,11 +319,12 @@ Module SolveMod
             Call EvaluateDesign(ShowProgress, GetFunctionCalls() <= 1)
         Loop
         If OptimizationUse = OptimizationUseEnum.OptimizationUseOptimize And OptimizationData.OptimizeLevel = optlevelEnum.optlevelDiscrete Then
-            If IsGATypeMethod() Then Call InitializeGA() Else Call InitializeDOC()
+            UseGA = IsGATypeMethod()
+            If UseGA Then Call InitializeGA() Else Call InitializeDOC()
             Info = 0
             GetGradient = False
             Do While Not CancelRequested
-                If IsGATypeMethod() Then Call OptimizeGA(Info, CallGA) Else Call OptimizeDiscrete(Info, GetGradient)
+                If UseGA Then Call OptimizeGA(Info, CallGA) Else Call OptimizeDiscrete(Info, GetGradient)
                 If Info = 0 Then Exit Do
                 Call EvaluateDesign(ShowProgress, False)
             Loop
@@ -905,7 +907,7 @@ Module SolveMod
                 If .ControlType = 1 Then
                     MSet = .FlowControlSolver
                 Else
-                    MSet = .FlowControlVolFlow(diaChangeEnum.diaSolver) * Math.Max(Pa, 0.0001) * 144 / (FluidRg * NodeT(ElemFrom(e)))
+                    MSet = .FlowControlVolFlow(diaChangeEnum.diaSolver) * JctInletDensity(j, Pa)
                 End If
                 n = ElemTo(e)
             Else
@@ -957,7 +959,7 @@ Module SolveMod
         Dim i As Integer
 
         Select Case Pump.PumpType
-            Case 1 : Return Pump.CompressorDesignFlowVol(diaChangeEnum.diaSolver) * PumpInletDensity(j, Pa)
+            Case 1 : Return Pump.CompressorDesignFlowVol(diaChangeEnum.diaSolver) * CSng(JctInletDensity(j, Pa))
             Case 2 : Return Pump.DesignFlowHead * Convert_To_lbm_s(Pump.DesignFlowHeadUnits)
         End Select
         If PumpRise(j, 0, Pa) <= DP Then Return 0
@@ -979,12 +981,15 @@ Module SolveMod
     ''' inlet density for the inlet pressure Pa (psia).
     ''' </summary>
     Private Function PumpRise(ByVal j As Integer, ByVal Mdot As Double, ByVal Pa As Double) As Double
-        Return CompressorDP(j, Mdot, True, JctObj(j).JPump.SpeedSolver * 100, False, False, PumpInletDensity(j, Pa))
+        Return CompressorDP(j, Mdot, True, JctObj(j).JPump.SpeedSolver * 100, False, False, CSng(JctInletDensity(j, Pa)))
     End Function
 
-    ''' <summary>Density (lbm/ft3) of the gas entering pump junction j at the inlet pressure Pa (psia).</summary>
-    Private Function PumpInletDensity(ByVal j As Integer, ByVal Pa As Double) As Single
-        Return CSng(Math.Max(Pa, 0.0001) * 144 / (FluidRg * NodeT(JctNodeIn(j))))
+    ''' <summary>
+    ''' Density (lbm/ft3) of the gas entering junction j (a pump or control valve element) at the
+    ''' inlet pressure Pa (psia).
+    ''' </summary>
+    Private Function JctInletDensity(ByVal j As Integer, ByVal Pa As Double) As Double
+        Return Math.Max(Pa, 0.0001) * 144 / (FluidRg * NodeT(JctNodeIn(j)))
     End Function
 
     ''' <summary>
