@@ -264,16 +264,15 @@ Partial Friend Class CScenario
 
     ''' <summary>
     ''' Makes this scenario's own data (junction and pipe changes, the stored settings lines,
-    ''' junction deltas, notes and type) a copy of OtherScenario's. Name is copied only with
-    ''' CopyName; path, parent, output files and archives stay as they are.
+    ''' junction deltas and type) a copy of OtherScenario's, its notes too with CopyNotes (a clone
+    ''' of a saved scenario); name, path, parent, output files and archives stay as they are.
     ''' </summary>
-    Public Sub CopyMeFrom(ByVal OtherScenario As CScenario, ByVal CopyName As Boolean)
+    Public Sub CopyMeFrom(ByVal OtherScenario As CScenario, ByVal CopyNotes As Boolean)
 
         If OtherScenario Is Nothing Or OtherScenario Is Me Then Exit Sub
 
         With OtherScenario
-            If CopyName Then Name = .Name
-            Notes = .Notes
+            If CopyNotes Then Notes = .Notes
             ScenarioTypeFlag = .ScenarioTypeFlag
             ScenarioCostCalcMode = .ScenarioCostCalcMode
 

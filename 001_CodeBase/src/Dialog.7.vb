@@ -325,6 +325,7 @@ Partial Module Dialog
             Write_INI_Lastfiles()
             UpdateRecentFluidList()
             ArrangeWorkspaceToolbox()
+            FORMMDI.ScenarioMgrControl1.initialize()
         ElseIf ErrorNum = -1 Then
             FORMMDI.MNU_FileNew()
         End If

@@ -71,6 +71,7 @@ Partial Public Class MDI_Form
         ClearModelObjects()
         Call InitializeProjectObjects()
         SetupNewProject()
+        ScenarioMgrControl1.initialize()
         InitializeLayers(True, False)
         WorkspaceLayers.AnimLayerVisibleCheck()
         ModelSavedFlag = True
@@ -391,9 +392,19 @@ Partial Public Class MDI_Form
         If COMPDATA.ScenarioMgr.LastScenarioExists() Then COMPDATA.ScenarioMgr.LoadNewScenario("", True)
     End Sub
 
+    ''' <summary>
+    ''' A disconnected copy of the current scenario under the name the user gives, shown in the
+    ''' scenario tree.
+    ''' </summary>
     Public Sub MNU_ViewOptScenario()
-        Dim NewScenarioName As String = ""
+        Dim Namer As New NameForm
+        Namer.Text = "Generate Disconnected Scenario"
+        Namer.LBL_Header.Text = "Disconnected Scenario Name"
+        Namer.CharsNotAllowed = COMPDATA.ScenarioMgr.ScenarioPathSeparator
+        If Namer.ShowDialog(Me) <> DialogResult.OK Then Exit Sub
+        Dim NewScenarioName As String = Trim(Namer.TXT_Name.Text)
         COMPDATA.ScenarioMgr.MakeDisconnectedScenario(NewScenarioName)
+        ScenarioMgrControl1.LoadScenarioTreeView()
     End Sub
 
     Public Sub MNU_ViewGSCManager()
