@@ -420,6 +420,10 @@ Partial Public Class MDI_Form
 
     Public Sub MNU_ViewCostAppManager()
         Dim Costfrm As New CostApplyMgrForm
+        ' Every pipe and junction of the model.
+        Costfrm.SetupForm(COMPDATA.objtypesEnum.objtypeBoth, -1)
+        ' SetupForm cancels (with its message) when there is nothing to cost.
+        If Costfrm.DialogResult = DialogResult.Cancel Then Exit Sub
         Costfrm.ShowDialog(Me)
     End Sub
 

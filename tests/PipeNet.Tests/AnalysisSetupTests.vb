@@ -23,6 +23,26 @@ Public Class AnalysisSetupTests
         Assert.Equal(17.0, CDbl(CostSettings.SystemLife))
     End Sub
 
+    ' View, Cost Application Manager with costs calculated lists every pipe and junction.
+    <Fact>
+    Public Sub CostApplicationManagerListsThePipesAndJunctions()
+        BuildTwoPressureModel()
+        FORMMDI.MNU_Analysis_CostCalc(optlevelEnum.optlevelCostReportOnly)
+        Dim Objects As New List(Of String)
+        Dialogs.Answer(Of CostApplyMgrForm)(
+            Sub(frm)
+                For r As Integer = 1 To frm.GRD_CostApply.Rows - 1
+                    Objects.Add(frm.GRD_CostApply.TextMatrix(r, 0))
+                Next
+                frm.BTN_Cancel.PerformClick()
+            End Sub)
+        FORMMDI.MNU_ViewCostAppManager()
+        Assert.Empty(Dialogs.Messages)
+        Assert.Contains("Pipe P1", Objects)
+        Assert.Contains("Junction J1", Objects)
+        Assert.Contains("Junction J2", Objects)
+    End Sub
+
     <Fact>
     Public Sub SolutionAdvancedSetAsDefaultWritesTheIni()
         BuildTwoPressureModel()
