@@ -18,7 +18,19 @@ Namespace C1.Win.C1FlexGrid.StubInternals
 
         Public Function get_Cell(ByVal setting As CellPropertySettings, ByVal row1 As Integer, ByVal col1 As Integer,
                                  Optional ByVal row2 As Integer = -1, Optional ByVal col2 As Integer = -1) As Object
-            Return GetCellProperty(setting, row1, col1)
+            If row2 < 0 Then row2 = row1
+            If col2 < 0 Then col2 = col1
+            If setting <> CellPropertySettings.flexcpText OrElse (row2 = row1 AndAlso col2 = col1) Then Return GetCellProperty(setting, row1, col1)
+            ' The text of a range, as Clip gives it: tabs between columns, line breaks between rows.
+            Dim sb As New System.Text.StringBuilder
+            For r As Integer = Math.Min(row1, row2) To Math.Max(row1, row2)
+                If r > Math.Min(row1, row2) Then sb.Append(vbCrLf)
+                For c As Integer = Math.Min(col1, col2) To Math.Max(col1, col2)
+                    If c > Math.Min(col1, col2) Then sb.Append(vbTab)
+                    sb.Append(CStr(GetCellProperty(setting, r, c)))
+                Next
+            Next
+            Return sb.ToString()
         End Function
 
         Public Sub set_Cell(ByVal setting As CellPropertySettings, ByVal row1 As Integer, ByVal col1 As Integer, ByVal value As Object)

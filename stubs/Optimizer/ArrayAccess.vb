@@ -52,7 +52,7 @@ Friend Module ArrayAccess
         Return MaxViolation
     End Function
 
-    Private Const FeasibleTolerance As Double = 0.000001
+    Friend Const FeasibleTolerance As Double = 0.000001
 
     ''' <summary>
     ''' Feasibility first: a point with a smaller constraint violation is better; between two

@@ -1,35 +1,52 @@
-' Stand-in for the optimiser DLLs: the continuous search behind DOT, ALLDOT, ALLDOTC and OPTIM (a bounded compass search).
+' Stand-in for the optimiser DLLs: the continuous search behind DOT, ALLDOT, ALLDOTC and OPTIM (a bounded pattern search).
 Option Strict On
 Option Explicit On
 
 ''' <summary>
-''' A bounded compass (pattern) search driven by reverse communication, on the objective plus a
-''' quadratic penalty on the violated constraints (satisfied at or below zero). Each design
-''' variable is stepped up and down from the best point so far; a step that lowers the penalised
-''' objective is kept; after a sweep with no gain every step is halved. When all steps are below
-''' their limit while a constraint is still violated, the penalty is made 100 times heavier and the
-''' steps reopened; otherwise, or when the evaluation budget is spent, the search ends. It needs no
-''' gradients, so it never asks for them. The method number the caller passes does not change it.
+''' A bounded pattern search (Hooke and Jeeves) driven by reverse communication. An exploration
+''' steps each design variable in turn up, or else down, from the best point found so far in it,
+''' keeping each step that reaches a better point. When an exploration ends better than the base
+''' point, that end becomes the base and the search jumps on by the same move again (the pattern
+''' move) and explores there, as long as this keeps gaining; when an exploration about the base
+''' gains nothing, every step is halved. The search ends when all steps are below their limit or
+''' the evaluation budget is spent. Points are ranked feasibility first (constraints are satisfied
+''' at or below zero): a smaller violation is better, then a smaller objective, and between feasible
+''' points of the same objective the one whose largest constraint lies further below zero (a goal
+''' seek's band method, whose objective is the band's width alone, draws the goals in before it
+''' narrows the band). It needs no gradients, so it never asks for them. The method number the
+''' caller passes does not change it.
 ''' </summary>
 Friend Class CompassSearch
+
+    ''' <summary>A point with its objective and constraints.</summary>
+    Private Class Point
+        Friend X() As Double
+        Friend F As Double
+        Friend G() As Double
+        Friend ReadOnly Property V As Double
+            Get
+                Return Violation(G)
+            End Get
+        End Property
+    End Class
 
     Private NumVariables As Integer
     Private LowerBound() As Double
     Private UpperBound() As Double
-    Private BaseX() As Double
-    Private BaseG() As Double
-    Private BaseF As Double
-    Private BaseViolation As Double
-    Private TrialX() As Double
     Private StepSize() As Double
     Private MinStep() As Double
-    Private Direction As Integer
-    Private Improved As Boolean
+    ''' <summary>The best point so far, and the best point of the exploration under way.</summary>
+    Private Base, Center As Point
+    ''' <summary>The point handed out for evaluation.</summary>
+    Private TrialX() As Double
+    ''' <summary>The variable being explored, and whether its downward step is being tried.</summary>
+    Private ExploreIndex As Integer
+    Private TryingDown As Boolean
+    ''' <summary>True while the point handed out is a pattern move, whose exploration follows.</summary>
+    Private AwaitingPattern As Boolean
     Private AwaitingBase As Boolean
     Private Evaluations As Integer
     Private MaxEvaluations As Integer
-    Private Penalty As Double
-    Private Const MaxPenalty As Double = 1.0E+12
 
     ''' <summary>The one search under way; the DLLs kept a single run's state too.</summary>
     Friend Shared Current As New CompassSearch
@@ -39,28 +56,27 @@ Friend Class CompassSearch
         NumVariables = NDV
         LowerBound = ReadArray(XL, NDV)
         UpperBound = ReadArray(XU, NDV)
-        BaseX = ReadArray(X, NDV)
+        TrialX = ReadArray(X, NDV)
         ReDim StepSize(NDV - 1)
         ReDim MinStep(NDV - 1)
         For i As Integer = 0 To NDV - 1
-            BaseX(i) = Clamp(i, BaseX(i))
+            TrialX(i) = Clamp(i, TrialX(i))
             Dim Range As Double = UpperBound(i) - LowerBound(i)
             If Range > 0 AndAlso Range < 1.0E+20 Then
                 StepSize(i) = 0.1 * Range
                 MinStep(i) = 0.0001 * Range
             Else
-                Dim Scale As Double = Math.Max(Math.Abs(BaseX(i)), 1.0)
+                Dim Scale As Double = Math.Max(Math.Abs(TrialX(i)), 1.0)
                 StepSize(i) = 0.1 * Scale
                 MinStep(i) = 0.000001 * Scale
             End If
         Next
-        TrialX = CType(BaseX.Clone(), Double())
         WriteArray(X, TrialX)
         AwaitingBase = True
-        Penalty = 10
+        AwaitingPattern = False
         Evaluations = 0
-        MaxEvaluations = 100 * (NDV + 1)
-        DotOutput.WriteLine("Compass search: " & NDV & " design variables, at most " & MaxEvaluations & " evaluations")
+        MaxEvaluations = 500 * (NDV + 1)
+        DotOutput.WriteLine("Pattern search: " & NDV & " design variables, at most " & MaxEvaluations & " evaluations")
     End Sub
 
     ''' <summary>
@@ -69,78 +85,97 @@ Friend Class CompassSearch
     ''' Obj and G set to the best point found.
     ''' </summary>
     Friend Function Advance(ByRef X As Double, ByRef Obj As Double, ByRef G As Double, ByVal NCON As Integer) As Boolean
-        Dim Constraints() As Double = ReadArray(G, NCON)
-        Dim F As Double = Obj
-        Dim V As Double = Violation(Constraints)
+        Dim Trial As New Point With {.X = CType(TrialX.Clone(), Double()), .F = Obj, .G = ReadArray(G, NCON)}
         Evaluations += 1
 
         If AwaitingBase Then
             AwaitingBase = False
-            SetBase(TrialX, F, V, Constraints)
-            Direction = 0
-            Improved = False
-        ElseIf Merit(F, Constraints) < Merit(BaseF, BaseG) Then
-            SetBase(TrialX, F, V, Constraints)
-            Improved = True
+            Base = Trial
+            Report(Base)
+            StartExploring(Base)
+        ElseIf AwaitingPattern Then
+            ' The exploration goes on from the pattern point, better or not.
+            AwaitingPattern = False
+            StartExploring(Trial)
+        ElseIf IsBetter(Trial, Center) Then
+            Center = Trial
+            NextVariable()
+        ElseIf Not TryingDown Then
+            TryingDown = True
+        Else
+            NextVariable()
         End If
 
-        If Evaluations < MaxEvaluations Then
-            Do
-                If Direction >= 2 * NumVariables Then
-                    If Not Improved Then
-                        Dim AllSmall As Boolean = True
-                        For i As Integer = 0 To NumVariables - 1
-                            StepSize(i) /= 2
-                            If StepSize(i) >= MinStep(i) Then AllSmall = False
-                        Next
-                        If AllSmall Then
-                            If BaseViolation <= 0.000001 OrElse Penalty >= MaxPenalty Then Exit Do
-                            Penalty *= 100
-                            For i As Integer = 0 To NumVariables - 1
-                                StepSize(i) = 100 * MinStep(i)
-                            Next
-                            DotOutput.WriteLine("Constraint still violated: penalty raised to " & Penalty.ToString())
-                        End If
-                    End If
-                    Direction = 0
-                    Improved = False
+        Do While Evaluations < MaxEvaluations
+            If ExploreIndex >= NumVariables Then
+                If IsBetter(Center, Base) Then
+                    ' Jump on by the move just made, from the new base.
+                    Dim Pattern() As Double = CType(Center.X.Clone(), Double())
+                    For i As Integer = 0 To NumVariables - 1
+                        Pattern(i) = Clamp(i, 2 * Center.X(i) - Base.X(i))
+                    Next
+                    Base = Center
+                    Report(Base)
+                    AwaitingPattern = True
+                    Return HandOut(X, Pattern)
                 End If
-                Dim Index As Integer = Direction \ 2
-                Dim Delta As Double = If(Direction Mod 2 = 0, StepSize(Index), -StepSize(Index))
-                Direction += 1
-                Dim Value As Double = Clamp(Index, BaseX(Index) + Delta)
-                If Value <> BaseX(Index) Then
-                    TrialX = CType(BaseX.Clone(), Double())
-                    TrialX(Index) = Value
-                    WriteArray(X, TrialX)
-                    Return True
+                If Center IsNot Base Then
+                    ' The exploration from a pattern point gained nothing: explore about the base.
+                    StartExploring(Base)
+                    Continue Do
                 End If
-            Loop
-        End If
+                Dim AllSmall As Boolean = True
+                For i As Integer = 0 To NumVariables - 1
+                    StepSize(i) /= 2
+                    If StepSize(i) >= MinStep(i) Then AllSmall = False
+                Next
+                If AllSmall Then Exit Do
+                StartExploring(Base)
+            End If
+            Dim Value As Double = Clamp(ExploreIndex, Center.X(ExploreIndex) + If(TryingDown, -StepSize(ExploreIndex), StepSize(ExploreIndex)))
+            If Value <> Center.X(ExploreIndex) Then
+                Dim Moved() As Double = CType(Center.X.Clone(), Double())
+                Moved(ExploreIndex) = Value
+                Return HandOut(X, Moved)
+            End If
+            If TryingDown Then NextVariable() Else TryingDown = True
+        Loop
 
         ' Done: hand back the best point and its values.
-        WriteArray(X, BaseX)
-        Obj = BaseF
-        WriteArray(G, BaseG)
-        DotOutput.WriteLine("Compass search finished after " & Evaluations & " evaluations: objective " & Obj.ToString() & ", largest constraint violation " & BaseViolation.ToString())
+        WriteArray(X, Base.X)
+        Obj = Base.F
+        WriteArray(G, Base.G)
+        DotOutput.WriteLine("Pattern search finished after " & Evaluations & " evaluations: objective " & Obj.ToString() & ", largest constraint violation " & Base.V.ToString())
         Return False
     End Function
 
-    ''' <summary>The objective plus Penalty times the sum of squared constraint violations.</summary>
-    Private Function Merit(ByVal F As Double, ByVal Constraints() As Double) As Double
-        Dim Sum As Double = 0
-        For Each Value As Double In Constraints
-            If Value > 0 Then Sum += Value * Value
-        Next
-        Return F + Penalty * Sum
+    Private Sub StartExploring(ByVal From As Point)
+        Center = From
+        ExploreIndex = 0
+        TryingDown = False
+    End Sub
+
+    Private Sub NextVariable()
+        ExploreIndex += 1
+        TryingDown = False
+    End Sub
+
+    Private Function HandOut(ByRef X As Double, ByVal Values() As Double) As Boolean
+        TrialX = Values
+        WriteArray(X, TrialX)
+        Return True
     End Function
 
-    Private Sub SetBase(ByVal Point() As Double, ByVal F As Double, ByVal V As Double, ByVal Constraints() As Double)
-        BaseX = CType(Point.Clone(), Double())
-        BaseF = F
-        BaseViolation = V
-        BaseG = Constraints
-        DotOutput.WriteLine("Evaluation " & Evaluations & ": objective " & F.ToString() & ", largest constraint violation " & V.ToString())
+    ''' <summary>True when point A ranks above point B (see the class).</summary>
+    Private Shared Function IsBetter(ByVal A As Point, ByVal B As Point) As Boolean
+        If A.F = B.F AndAlso A.V <= FeasibleTolerance AndAlso B.V <= FeasibleTolerance AndAlso A.G.Length > 0 Then
+            Return A.G.Max() < B.G.Max()
+        End If
+        Return ArrayAccess.IsBetter(A.F, A.V, B.F, B.V)
+    End Function
+
+    Private Sub Report(ByVal P As Point)
+        DotOutput.WriteLine("Evaluation " & Evaluations & ": objective " & P.F.ToString() & ", largest constraint violation " & P.V.ToString())
     End Sub
 
     Private Function Clamp(ByVal Index As Integer, ByVal Value As Double) As Double

@@ -43,6 +43,76 @@ Public Class AnalysisSetupTests
         Assert.Contains("Junction J2", Objects)
     End Sub
 
+    ' Air at 68 deg. F from J1 through pipe 1 (800 ft), a branch J2 and pipe 2 (384 ft) into J3,
+    ' both pipes 0.05 ft across. Goal seek with the pressures of J1 and J3 as variables: pipe 1
+    ' carries 5E-4 lbm/sec and pipe 2's inlet static pressure is 14.9 psia. The laminar isothermal
+    ' pipe of the hand flow (14.8^2 - 14.7^2 = 2.95 psia^2 over 1000 ft at 4.41E-4 lbm/sec) gives
+    ' P1^2 - P2^2 = 6.69 psia^2 per ft and lbm/sec:
+    '   J1^2 = 14.9^2 + 6.69 x 800 x 5E-4 = 222.01 + 2.68, J1 = 14.990 psia,
+    '   J3^2 = 14.9^2 - 6.69 x 384 x 5E-4 = 222.01 - 1.28, J3 = 14.857 psia.
+    <Fact>
+    Public Sub GoalSeekWithTwoVariablesMeetsTwoGoals()
+        Dim Api As New AFTAPI.AFTAPIService
+        Assert.Equal("", Api.AFTAPIAddJctByCoords(JunctionTypeEnum.PRESSURE_KNOWN, 1, 100, 100))
+        Assert.Equal("", Api.AFTAPIAddJctByCoords(JunctionTypeEnum.BRANCH, 2, 300, 100))
+        Assert.Equal("", Api.AFTAPIAddJctByCoords(JunctionTypeEnum.PRESSURE_KNOWN, 3, 500, 100))
+        Assert.Equal("", Api.AFTAPIAddPipe(1, 1, 2))
+        Assert.Equal("", Api.AFTAPIAddPipe(2, 2, 3))
+        AutoConnectAll(False)
+        For Each Jct As Object() In {New Object() {1, 15.0!}, New Object() {3, 14.7!}}
+            With JctObj(JctIndexFromTag(CInt(Jct(0))))
+                .JPresKnown.Pressure = CSng(Jct(1))
+                .JPresKnown.PressureUnits = "psia"
+                .JPresKnown.Temperature = 68
+                .JPresKnown.TemperatureUnits = "deg. F"
+            End With
+        Next
+        For Each Pipe As Object() In {New Object() {1, 800.0!}, New Object() {2, 384.0!}}
+            With PipeObj(CInt(Pipe(0)))
+                .LengthUnits = "feet"
+                .AddLengthSegment(CSng(Pipe(1)))
+                .IDUnits = "feet"
+                .ID = 0.05
+                .IsPipeDefined(True)
+            End With
+        Next
+        For j As Integer = 1 To MaxJctIndex
+            JctObj(j).IsJctDefined(False, False)
+        Next
+        ReDim SystemData.ProjectFluid(1)
+        SystemData.ProjectFluid(1) = New CFluid
+        SystemData.ProjectFluid(1).FluidName = "air"
+        SystemData.NumberOfProjectFluids = 1
+        SetModelStatus(False, True, False)
+        ' Goal seek is a licensed module: the test starts behind its check.
+        FORMMDI.gscAccess = gscAccessEnum.gscAccessUse
+        Dialogs.Answer(Of GSCForm)(
+            Sub(f)
+                f.BTN_NewVariable.PerformClick()
+                f.BTN_NewVariable.PerformClick()
+                f.GRD_Variables.TextMatrix(2, 4) = JctObj(JctIndexFromTag(3)).NumberAndName(True, 1, False)
+                f.TAB_Specs.SelectedTab = f.TAB_Goals
+                f.BTN_NewGoal.PerformClick()
+                f.BTN_NewGoal.PerformClick()
+                f.GRD_Goals.TextMatrix(1, 6) = "0.0005"
+                f.GRD_Goals.TextMatrix(1, 7) = "lbm/sec"
+                f.GRD_Goals.TextMatrix(2, 4) = "Pressure Static"
+                f.GRD_Goals.TextMatrix(2, 6) = "14.9"
+                f.GRD_Goals.TextMatrix(2, 7) = "psia"
+                f.GRD_Goals.TextMatrix(2, 8) = PipeObj(2).NumberAndName(True, 1, False)
+                f.GRD_Goals.TextMatrix(2, 9) = "Inlet"
+                f.BTN_OK.PerformClick()
+            End Sub)
+        FORMMDI.MNU_AnalysisGSC()
+        FORMMDI.MNU_AnalysisRun()
+        Assert.Empty(Dialogs.Messages)
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(PipeResults(1).Mdot, 0.0004995, 0.0005005)
+        Assert.InRange(GSCManager.GoalObj(2).GoalActualSolver, 14.89!, 14.91!)
+        Assert.InRange(JctObj(JctIndexFromTag(1)).JPresKnown.PressureSolver, 14.98!, 15.0!)
+        Assert.InRange(JctObj(JctIndexFromTag(3)).JPresKnown.PressureSolver, 14.85!, 14.865!)
+    End Sub
+
     <Fact>
     Public Sub SolutionAdvancedSetAsDefaultWritesTheIni()
         BuildTwoPressureModel()
