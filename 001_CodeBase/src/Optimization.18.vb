@@ -359,6 +359,9 @@ Partial Module Optimization
                 CostValue = CostValue / 10 ^ (CInt(UnitStyle))
         End Select
 
+        ' Engineering values (volumes, areas, weights) are written in the output's number format.
+        If CostSettings.CostDataType = optobjCategoryEnum.optobjCatEngineering Then Return FormattedNumber(CostValue, CostValue, CostValue)
+
         ' A NumDecPlaces of -1 means UseFormat is used as given. Otherwise a grouped pattern is
         ' built, such as "#,##0.00" for 2 places or "#,##0" for 0.
         If NumDecPlaces = -1 Then

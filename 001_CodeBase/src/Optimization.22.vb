@@ -709,7 +709,7 @@ Partial Module Optimization
 	End Sub
 
 
-	Public Sub XferOptCostInfo()
+	Public Sub XferOptCostInfo(Optional ByVal FromCostSettings As Boolean = False)
 		Dim L As Integer
 		' In EXE mode errors are skipped silently, so a failed copy leaves later entries unset
 		' instead of stopping.
@@ -718,9 +718,9 @@ Partial Module Optimization
 		End If
 
 		' The copy direction depends on whether automated sizing is used. If it is, the
-		' optimization data feeds CostSettings; otherwise CostSettings feeds the optimization
-		' data.
-		If IsAutomatedSizingUsedAny() Then
+		' optimization data feeds CostSettings; otherwise, or when the cost settings window has
+		' just stored CostSettings (FromCostSettings), CostSettings feeds the optimization data.
+		If IsAutomatedSizingUsedAny() And Not FromCostSettings Then
 			Select Case OptimizationData.OptimizeLevel
 				' Any nonzero OptimizeLevel becomes cost level 2, while the reverse branch copies
 				' CostLevel straight back, so a level of 1 returns as 2 after a round trip.

@@ -1045,7 +1045,7 @@ Friend Class OptimizationControlForm
 
         ' Sets appropriate values in automated sizing context
         ' All the individual fields will be selected for viewing.
-        XferOptCostInfo()
+        XferOptCostInfo(True)
 
     End Sub
 

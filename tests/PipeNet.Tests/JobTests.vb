@@ -335,7 +335,7 @@ Public Class JobTests
         Assert.True(FORMOutput.TAB_GeneralOutput.Visible)
         Dim Lines As List(Of String) = FORMOutput.LST_GeneralOutput.Items.Cast(Of Object).Select(Function(o) o.ToString()).ToList()
         Assert.Contains(Lines, Function(l) l.StartsWith("Mass Flow Rate Tolerance"))
-        Assert.Equal("Total of All Model Costs = 2  feet3", Lines.Last())
+        Assert.Equal("Total of All Model Costs = 1.963  feet3", Lines.Last())
         Assert.True(FORMOutput.TAB_GeneralOutput.TabPages.Contains(FORMOutput.GRD_CostReport.Parent))
     End Sub
 
