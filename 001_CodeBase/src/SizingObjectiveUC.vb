@@ -468,6 +468,18 @@ Public Class SizingObjectiveUC
 
     End Sub
 
+    ''' <summary>
+    ''' A new objective: its cost data handed on, the cost report's columns and cost units set for
+    ''' it (as the sizing control window's OK sets them; the run shows its objective in these
+    ''' units), and the checklist updated.
+    ''' </summary>
+    Private Sub ObjectiveChanged()
+        Call Optimization.XferOptCostInfo()
+        SetCostReportDefault(OutputData, -1, 0)
+        SetOutputCostUnits(-1, 0)
+        Call Optimization.SetOptControlStatus()
+    End Sub
+
     Private Sub OPT_Obj_Monetary_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OPT_Obj_Monetary.CheckedChanged
 
         ' // Outputs:  Optimization.OptimizationData
@@ -487,8 +499,7 @@ Public Class SizingObjectiveUC
 
             Optimization.OptimizationData.ObjectiveCategory = optobjCategoryEnum.optobjCatMonetary
 
-            Call Optimization.XferOptCostInfo()
-            Call Optimization.SetOptControlStatus()
+            ObjectiveChanged()
 
         End If
 
@@ -512,8 +523,7 @@ Public Class SizingObjectiveUC
             ' reads for this category.
             Optimization.OptimizationData.NumObjectiveCostTypes = 1
             Optimization.OptimizationData.ObjectiveCostType(Optimization.OptimizationData.NumObjectiveCostTypes) = optobjCostTypeEnum.optobjCostTypeFlowVolume
-            Call Optimization.XferOptCostInfo()
-            Call Optimization.SetOptControlStatus()
+            ObjectiveChanged()
 
         End If
 
@@ -535,8 +545,7 @@ Public Class SizingObjectiveUC
             Optimization.OptimizationData.ObjectiveCategory = optobjCategoryEnum.optobjCatEngineering
             Optimization.OptimizationData.NumObjectiveCostTypes = 1
             Optimization.OptimizationData.ObjectiveCostType(Optimization.OptimizationData.NumObjectiveCostTypes) = optobjCostTypeEnum.optobjCostTypeInnerSurface
-            Call Optimization.XferOptCostInfo()
-            Call Optimization.SetOptControlStatus()
+            ObjectiveChanged()
 
         End If
 
@@ -558,8 +567,7 @@ Public Class SizingObjectiveUC
             Optimization.OptimizationData.ObjectiveCategory = optobjCategoryEnum.optobjCatEngineering
             Optimization.OptimizationData.NumObjectiveCostTypes = 1
             Optimization.OptimizationData.ObjectiveCostType(Optimization.OptimizationData.NumObjectiveCostTypes) = optobjCostTypeEnum.optobjCostTypePipeWeight
-            Call Optimization.XferOptCostInfo()
-            Call Optimization.SetOptControlStatus()
+            ObjectiveChanged()
 
         End If
 
@@ -581,8 +589,7 @@ Public Class SizingObjectiveUC
             Optimization.OptimizationData.ObjectiveCategory = optobjCategoryEnum.optobjCatEngineering
             Optimization.OptimizationData.NumObjectiveCostTypes = 1
             Optimization.OptimizationData.ObjectiveCostType(Optimization.OptimizationData.NumObjectiveCostTypes) = optobjCostTypeEnum.optobjCostTypePipeFluidWeight
-            Call Optimization.XferOptCostInfo()
-            Call Optimization.SetOptControlStatus()
+            ObjectiveChanged()
 
 
         End If

@@ -221,7 +221,12 @@ Module SolveMod
                 SolverError = SolverErrorEnum.NETWORK_ERROR
             Else
                 If IsDesignSearchRun(RunType) Then
+                    Call SortOutputByTag()
                     If OptimizationUse = OptimizationUseEnum.OptimizationUseGSC AndAlso Not GSCManager.SetupSolver(Msg) Then
+                        SolverError = SolverErrorEnum.OPTIMIZATION_SETUP_ERROR
+                    ElseIf OptimizationUse = OptimizationUseEnum.OptimizationUseOptimize AndAlso CheckModelSetup(PipeOutputOrder, JctOutputOrder, RunType <> runsolverEnum.runsolverBatch) > 0 Then
+                        ' The model diagnostics window has named the problems (pipes without a
+                        ' candidate set, links, cost data).
                         SolverError = SolverErrorEnum.OPTIMIZATION_SETUP_ERROR
                     Else
                         Call SolveDesignSearch(ShowProgress)
