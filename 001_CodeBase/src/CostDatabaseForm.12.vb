@@ -124,9 +124,13 @@ Partial Class CostDatabaseForm
     End Sub
 
     ''' <summary>
-    ''' Starts a new, empty cost database (after offering to save the one open).
+    ''' Starts a new, empty cost database (after offering to save the one open) for the engineering
+    ''' database the user chooses, whose materials, junctions and fittings it lists.
     ''' </summary>
     Private Sub BTN_New_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_New.Click
+        Dim EngDBFile As String = ""
+        Dim Response As Integer
+
         If CostDBLoaded And Not CostDBSaved Then
             Select Case MsgBox("The cost database has been modified. Do you want to save it?", MsgBoxStyle.YesNoCancel Or MsgBoxStyle.Question, AFTAppName)
                 Case MsgBoxResult.Cancel
@@ -136,6 +140,8 @@ Partial Class CostDatabaseForm
                     If Not CostDBSaved Then Exit Sub
             End Select
         End If
+        Call PromptForEngDB(EngDBFile, True, Response)
+        If Response > 0 Or EmptyString(EngDBFile) Then Exit Sub
 
         ClearPipeMatsAndTree()
         ClearCustJctsAndTree()
@@ -151,6 +157,20 @@ Partial Class CostDatabaseForm
         TXT_Association.Text = ""
         TXT_Notes.Text = ""
         Change_ComboBox_ListIndex(CMB_MonetaryUnit, ParameterData.PreferredUnits(cPreferredUnitEnum.PREFMoney), False, False, False)
+        EngineeringDBFilename = EngDBFile
+        LBL_EngineeringFilename.Text = TrimFileName(EngineeringDBFilename, 100)
+        EngDBDescription = GetDBName(EngineeringDBFilename, False)
+        LBL_EngineeringDescription.Text = EngDBDescription
+        EngDBSourceNum = GetDBIndex(EngDBDescription)
+        For i As Integer = 1 To TAB_Specs.TabPages.Count - 1
+            TAB_Specs.TabPages(i).TabVisible = True
+        Next i
+        Call HideTabs()
+        Call LoadPipeMaterials()
+        Call LoadJctsInDB()
+        Call FillJctTree()
+        Call LoadAddLosses()
+        Call FillAddLossTree()
 
         SetFrameEnable(True)
         LBL_NoDBMessage.Visible = False
@@ -250,6 +270,7 @@ Partial Class CostDatabaseForm
         End If
 
         Call SetupGridsAndTables()
+        Call Load_Monetary_Units(CMB_MonetaryUnit)
         If CostDB Is Nothing Then CostDB = New CCostManager
 
         'no database is active until one is opened or made
