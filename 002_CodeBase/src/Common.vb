@@ -127,7 +127,7 @@ Module Common
     ''' Negative entries pass as long as they are not below zero absolute after conversion to psia.
     ''' Blank text is not checked.
     ''' </summary>
-    Friend Sub ChkSpecWinPress(ByVal TXT_Pressure As TextBox, ByVal CMB_PressureUnits As ComboBox, ByVal Description As String, ByVal CloseFormFlag As Boolean)
+    Friend Sub ChkSpecWinPress(ByVal TXT_Pressure As TextBox, ByVal CMB_PressureUnits As ComboBox, ByVal Description As String, ByRef CloseFormFlag As Boolean)
         ' *
 
         '   *  Goal: Make sure that a vacuum pressure is not below absolute zero.

@@ -225,7 +225,6 @@ Module IOFiles
                 'property two
                 Call LoadInputStateSelections(1, False)
                 Call LoadStateUnits(.CMB_Property2, .CMB_Property2Units)
-                Call LoadStateUnits(.CMB_Property1, .CMB_Property1Units)
                 .CMB_Property2Units.SelectedIndex = Find_ComboBox_ListIndex(.CMB_Property2Units, aText)
                 If typeRange = 0 Then
                     .TXT_Property2Value1.Text = CStr(scratch)

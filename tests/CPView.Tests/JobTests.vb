@@ -235,6 +235,22 @@ Public Class JobTests
     End Sub
 
     <Fact>
+    Public Sub RefusedAtmosphericPressureKeepsUnitPreferencesOpen()
+        Dim StillOpen As Boolean
+        Dialogs.Answer(Of UnitPreferenceForm)(
+            Sub(frm)
+                frm.TXT_AtmosphericPressure.Text = "-20"
+                frm.CMB_AtmosphericPressureUnits.SelectedItem = "psia"
+                frm.BTN_OK.PerformClick()
+                StillOpen = frm.Visible AndAlso frm.DialogResult = DialogResult.None
+                frm.BTN_Cancel.PerformClick()
+            End Sub)
+        MainForm.MNU_Tools_UnitPrefs.PerformClick()
+        Assert.Contains("Negative absolute pressures", Dialogs.Messages(0))
+        Assert.True(StillOpen)
+    End Sub
+
+    <Fact>
     Public Sub ProjectSaveAsNewOpenAndLastFiles()
         Dim CpvFile As String = TempFile("Boiling.cpv")
         CalculateWaterAt100C()
@@ -257,6 +273,25 @@ Public Class JobTests
         MainForm.MNU_File_New.PerformClick()
         MainForm.MNU_File_LastFile0.PerformClick()
         Assert.Equal("120", MainForm.TXT_Property2Value1.Text)
+    End Sub
+
+    ' Methane at 5 bar and 300 K, by hand: rho = P M / (Z R T) = 5E5 x 16.043 / (0.991 x 8314.5 x 300)
+    ' = 3.245 kg/m3 = 0.2026 lbm/ft3 (read as 5 psia it would be 0.0140).
+    <Fact>
+    Public Sub ReopenedProjectCalculatesInItsSavedUnits()
+        Dim CpvFile As String = TempFile("Methane.cpv")
+        PickFluid("methane")
+        Assert.True(Calculate(inputmodeEnum.inputmodeSingle, propertyEnum.propertyPressure, "bar", {"5"},
+                              propertyEnum.propertyTemperature, "deg. K", {"300"}))
+        Dialogs.AnswerFile(CpvFile)
+        MainForm.MNU_File_SaveAs.PerformClick()
+        MainForm.MNU_File_New.PerformClick()
+
+        Dialogs.AnswerFile(CpvFile)
+        MainForm.MNU_File_Open.PerformClick()
+        Assert.Equal("bar", MainForm.Property1Units)
+        Assert.True(CalculateAsShown(inputmodeEnum.inputmodeSingle))
+        Assert.InRange(Number(Result(propertyEnum.propertyDensity, 1)), 0.2, 0.205)
     End Sub
 
     <Fact>

@@ -67,11 +67,10 @@ Friend Module Viewer
     End Sub
 
     ''' <summary>
-    ''' Input values as typed, then CalculateOutput's steps after its two licence checks.
+    ''' Input values as typed, then calculated as shown.
     ''' </summary>
     Friend Function Calculate(ByVal Mode As inputmodeEnum, ByVal Prop1 As propertyEnum, ByVal Units1 As String, ByVal Values1 As String(),
                               ByVal Prop2 As propertyEnum, ByVal Units2 As String, ByVal Values2 As String()) As Boolean
-        Dim CancelOp As Boolean
         With MainForm
             .InputMode = Mode
             .CMB_Property1.AFTListSetSelectedItem(Prop1)
@@ -88,6 +87,16 @@ Friend Module Viewer
                 Boxes1(I).Text = If(I < Values1.Length, Values1(I), "")
                 Boxes2(I).Text = If(I < Values2.Length, Values2(I), "")
             Next
+        End With
+        Return CalculateAsShown(Mode)
+    End Function
+
+    ''' <summary>
+    ''' CalculateOutput's steps after its two licence checks, on the input the window shows.
+    ''' </summary>
+    Friend Function CalculateAsShown(ByVal Mode As inputmodeEnum) As Boolean
+        Dim CancelOp As Boolean
+        With MainForm
             If Not CheckCalcButtonEnabled() Then Return False
 
             TransferAliasToFluidObject()
