@@ -121,4 +121,24 @@ Partial Friend Class CJctTank
         If EXE_Mode Then On Error Resume Next
     End Sub
 
+    ''' <summary>
+    ''' Copies this type's data from another tank; other types copy nothing.
+    ''' </summary>
+    Public Sub CopyJctTypeFrom(ByRef OtherJct As CJctCommon, Optional ByRef CopyLevel As Integer = 0)
+        Dim DataString As String
+        Dim IPos As Integer
+        Dim ErrFlag As Integer
+        Dim SaveNumPipes As Integer
+
+        If EXE_Mode Then On Error Resume Next
+
+        If OtherJct.JctType <> JunctionTypeEnum.TANK Then Exit Sub
+        SaveNumPipes = NumJctTypePipes
+        NumJctTypePipes = OtherJct.JTank.NumJctTypePipes
+        DataString = OtherJct.JTank.BuildJctTypeData(False)
+        IPos = 2 ' past the leading comma the data starts with
+        ParseJctTypeData(DataString, IPos, sepTypeEnum.SepTypeComma, False, JctTypeVerNum, ErrFlag)
+        NumJctTypePipes = SaveNumPipes
+    End Sub
+
 End Class

@@ -157,4 +157,46 @@ Partial Friend Class CJctValve
         End If
     End Sub
 
+    ''' <summary>
+    ''' Copies this type's data from another valve; other types copy nothing.
+    ''' </summary>
+    Public Sub CopyJctTypeFrom(ByRef OtherJct As CJctCommon, Optional ByRef CopyLevel As Integer = 0)
+        Dim DataString As String
+        Dim IPos As Integer
+        Dim ErrFlag As Integer
+        Dim SaveNumPipes As Integer
+
+        If EXE_Mode Then On Error Resume Next
+
+        If OtherJct.JctType <> JunctionTypeEnum.VALVE Then Exit Sub
+        SaveNumPipes = NumJctTypePipes
+        NumJctTypePipes = OtherJct.JValve.NumJctTypePipes
+        DataString = OtherJct.JValve.BuildJctTypeData(False)
+        IPos = 2 ' past the leading comma the data starts with
+        ParseJctTypeData(DataString, IPos, sepTypeEnum.SepTypeComma, False, JctTypeVerNum, ErrFlag)
+        NumJctTypePipes = SaveNumPipes
+    End Sub
+
+    ''' <summary>
+    ''' An exit valve (ExitType set) takes one pipe, any other valve two, one in and one out (one
+    ''' positive and one negative pipe number); appends a "Pipe Connections" line.
+    ''' </summary>
+    Public Function JctConnectionsOK(ByRef Parent As CJctCommon) As Boolean
+        Dim Result As Boolean = True
+
+        If ExitType <> 0 Then
+            If Parent.NumberOfPipes <> 1 Then Result = False
+        Else
+            If Parent.NumberOfPipes <> 2 Then Result = False
+            If Math.Sign(Parent.PipeNumber(1)) + Math.Sign(Parent.PipeNumber(2)) <> 0 Then Result = False
+        End If
+        If Parent.PipeNumber(1) = 0 Then Result = False
+        If NumJctTypePipes <> Parent.NumberOfPipes Then NumJctTypePipes = Parent.NumberOfPipes
+
+        mvarNumPropDefs = mvarNumPropDefs + 1
+        mvarPropDefString(mvarNumPropDefs) = "Pipe Connections"
+        mvarPropDefStatus(mvarNumPropDefs) = If(Result, 1, 0)
+        JctConnectionsOK = Result
+    End Function
+
 End Class

@@ -84,4 +84,56 @@ Public Class PipeFormsTests
         EditJunctionElevation(Of TeeWyeForm)(JunctionTypeEnum.TEE_AND_WYE, True)
     End Sub
 
+    ' A tank (J3) and a valve (J4) in line between the two pressure junctions, each opened from the
+    ' workspace, filled and OK'd: the tank keeps its surface pressure and temperature, the valve its
+    ' K and the 3-point transient table it held (the window's copy of the junction and the copy
+    ' back on OK go through the type's CopyJctTypeFrom).
+    <Fact>
+    Public Sub TankAndValveWindowsStoreTheirData()
+        BuildTwoPressureModel()
+        Dim Api As New AFTAPI.AFTAPIService
+        Assert.Equal("", Api.AFTAPIAddJctByCoords(JunctionTypeEnum.TANK, 3, 250, 300))
+        Assert.Equal("", Api.AFTAPIAddJctByCoords(JunctionTypeEnum.VALVE, 4, 550, 300))
+        Assert.Equal("", Api.AFTAPIAddPipe(2, 1, 3))
+        Assert.Equal("", Api.AFTAPIAddPipe(3, 3, 4))
+        Assert.Equal("", Api.AFTAPIAddPipe(4, 4, 2))
+        AutoConnectAll(False)
+        Dim T As Integer = JctIndexFromTag(3)
+        Dim V As Integer = JctIndexFromTag(4)
+        Dialogs.Answer(Of TankForm)(
+            Sub(frm)
+                Change_ComboBox_ListIndex(frm.CMB_TankPressureUnits, "psia", False, False, False)
+                frm.TXT_TankPressure.Text = "16.25"
+                Change_ComboBox_ListIndex(frm.CMB_TankTemperatureUnits, "deg. F", False, False, False)
+                frm.TXT_TankTemperature.Text = "80"
+                frm.BTN_OK.PerformClick()
+            End Sub)
+        FORMWorkspace.WorkspaceJctIndex = T
+        OpenSpecWindow()
+        For Each Point As Single() In {New Single() {0, 3.75}, New Single() {1, 5}, New Single() {2, 10}}
+            JctObj(V).JValve.AddTransientData(0, Point(0), Point(1))
+        Next
+        Dialogs.Answer(Of ValveForm)(
+            Sub(frm)
+                frm.OPT_Loss_KConstant.Checked = True
+                frm.TXT_Loss.Text = "3.75"
+                frm.BTN_OK.PerformClick()
+            End Sub)
+        FORMWorkspace.WorkspaceJctIndex = V
+        OpenSpecWindow()
+        Assert.Empty(Dialogs.Messages)
+        With JctObj(T).JTank
+            Assert.Equal(16.25!, .SurfacePressure)
+            Assert.Equal("psia", .SurfacePressureUnits)
+            Assert.Equal(80.0!, .Temperature)
+            Assert.Equal("deg. F", .TemperatureUnits)
+        End With
+        With JctObj(V).JValve
+            Assert.Equal(1, .LossType)
+            Assert.Equal(3.75!, .LossValueUser)
+            Assert.Equal(3, .TransientData(0).NumDataPoints)
+            Assert.Equal(10.0!, .TransientData(0).YValue(3, 1))
+        End With
+    End Sub
+
 End Class
