@@ -237,9 +237,9 @@ Partial Friend Class PipeForm
 				
 				' The value is converted through feet: value × feet per source unit × target units
 				' per foot. For example, 0.0018 in × (1/12) × 304.8 gives 0.04572 mm.
-				FloValue = PipeTypeRef.FrictionValue(TableIndex) * Convert_To_Feet(PipeTypeRef.FrictionValueUnits(TableIndex)) * Convert_From_Feet(ParameterData.PreferredUnits(15))
+				FloValue = PipeTypeRef.FrictionValue(TableIndex) * Convert_To_Feet(PipeTypeRef.FrictionValueUnits(TableIndex)) * Convert_From_Feet(ParameterData.PreferredUnits(DIAMETER_UNITS))
 				
-				SolutionUnits = ParameterData.PreferredUnits(15)
+				SolutionUnits = ParameterData.PreferredUnits(DIAMETER_UNITS)
 				
 				
 				
