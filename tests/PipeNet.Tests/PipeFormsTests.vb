@@ -136,4 +136,86 @@ Public Class PipeFormsTests
         End With
     End Sub
 
+    ' The shipped internal database's pipe materials: Steel - ANSI, 2 inch, Schedule 40 picked in
+    ' the pipe window gives the pipe its inside diameter, 2.375 - 2 x 0.154 = 2.067 in. (ASME
+    ' B36.10M), and the commercial steel roughness 0.0018 in.
+    <Fact>
+    Public Sub PipeWindowMaterialSizeAndTypeSetDiameterAndRoughness()
+        BuildTwoPressureModel()
+        Dim Picked As Boolean = True
+        Dialogs.Answer(Of PipeForm)(
+            Sub(frm)
+                Picked = Picked And Change_ComboBox_ListIndex(frm.CMB_Material, "Steel - ANSI", False, False, False)
+                Picked = Picked And Change_ComboBox_ListIndex(frm.CMB_Size, "2 inch", False, False, False)
+                Picked = Picked And Change_ComboBox_ListIndex(frm.CMB_Type, "Schedule 40", False, False, False)
+                frm.BTN_OK.PerformClick()
+            End Sub)
+        FORMWorkspace.WorkspacePipeIndex = 1
+        OpenSpecWindow()
+        Assert.True(Picked)
+        Assert.Empty(Dialogs.Messages)
+        With PipeObj(1)
+            Assert.Equal(2.067!, .ID)
+            Assert.Equal("inches", .IDUnits)
+            Assert.Equal(0.0018!, .Roughness)
+            Assert.Equal("inches", .RoughnessUnits)
+        End With
+    End Sub
+
+    ' The shipped fittings: a flush sharp-edged entrance (K 0.5) and a pipe exit (K 1.0, Crane
+    ' TP-410 A-29) given a quantity of 1 in the fittings window total K 0.5 + 1.0 = 1.50.
+    <Fact>
+    Public Sub TwoFittingsPickedGiveTheSumOfTheirK()
+        BuildTwoPressureModel()
+        Dim TotalK As String = ""
+        Dialogs.Answer(Of PipeForm)(
+            Sub(frm)
+                ShowTabOf(frm.BTN_Losses, frm.TAB_Specs)
+                frm.BTN_Losses.PerformClick()
+                TotalK = frm.TXT_TotalLosses.Text
+                frm.BTN_OK.PerformClick()
+            End Sub)
+        Dialogs.Answer(Of AddLossPipeForm)(
+            Sub(frm)
+                frm.TAB_Losses.SelectedTab = frm.TAB_EntranceExits
+                Dim Grid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic = frm.GRD_AddLoss_EntranceExits
+                For Row As Integer = 1 To Grid.Rows - 1
+                    If Grid.TextMatrix(Row, 0) = "Flush sharp-edged (C)" Or Grid.TextMatrix(Row, 0) = "Projecting sharp-edged or rounded (C)" Then
+                        Grid.StartEditing(Row, 1)
+                        Grid.Editor.Text = "1"
+                        Grid.FinishEditing(True)
+                    End If
+                Next
+                frm.BTN_OK.PerformClick()
+            End Sub)
+        FORMWorkspace.WorkspacePipeIndex = 1
+        OpenSpecWindow()
+        Assert.Empty(Dialogs.Messages)
+        Assert.Equal("1.50", TotalK)
+    End Sub
+
+    ' System Properties lists the standard fluids of the shipped internal database, and the one
+    ' picked and added becomes the project fluid with its database record (methane, molecular
+    ' weight 16.043).
+    <Fact>
+    Public Sub SystemPropertiesListsAndStoresAStandardFluid()
+        Dim Listed As String() = Nothing
+        Dialogs.Answer(Of SystemPropertiesForm_Arrow)(
+            Sub(frm)
+                frm.OPT_Database_RENVEVIAStandard.Checked = True
+                Listed = frm.LVW_AvailableFluids.Items.Cast(Of ListViewItem).Select(Function(Item) Item.Text).ToArray()
+                For Each Item As ListViewItem In frm.LVW_AvailableFluids.Items
+                    Item.Selected = (Item.Text = "Methane")
+                Next
+                frm.BTN_Add.PerformClick()
+                frm.BTN_OK.PerformClick()
+            End Sub)
+        FORMMDI.MNU_AnalysisFluid()
+        Assert.Empty(Dialogs.Messages)
+        Assert.Equal({"Air", "Methane", "Nitrogen"}, Listed)
+        Assert.Equal(1, SystemData.NumberOfProjectFluids)
+        Assert.Equal("Methane", SystemData.ProjectFluid(1).FluidName)
+        Assert.Equal(16.043!, SystemData.ProjectFluid(1).MolecularWeight)
+    End Sub
+
 End Class

@@ -28,6 +28,15 @@ Public Class StartTests
             For Each i As Integer In {1, 3, 5, 6}
                 PathObj(i).SetUpPathObj(PathObj(i).FileKeyWord, PathObj(i).FileName, UserFolder)
             Next
+            ' The program's own files (database list, internal database, Chempak data) are looked
+            ' for beside its exe, which here is not the test runner the process started from.
+            Dim ProgramFolder As String = IO.Path.GetDirectoryName(GetType(MDI_Form).Assembly.Location)
+            For Each i As Integer In {2, 4}
+                PathObj(i).SetUpPathObj(PathObj(i).FileKeyWord, PathObj(i).FileName, ProgramFolder)
+            Next
+            For Each i As Integer In {8, 9, 10}
+                PathObj(i).SetUpPathObj(PathObj(i).FileKeyWord, PathObj(i).FileName, ProgramFolder & "\..\Chempak Data")
+            Next
             StartStep(Splash, "SetInitialFileNames")
             Read_INI_INIControls()
             StartStep(Splash, "CheckNetworkInstallation")
