@@ -181,9 +181,10 @@ Public Class PipeFormsTests
                 Dim Grid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic = frm.GRD_AddLoss_EntranceExits
                 For Row As Integer = 1 To Grid.Rows - 1
                     If Grid.TextMatrix(Row, 0) = "Flush sharp-edged (C)" Or Grid.TextMatrix(Row, 0) = "Projecting sharp-edged or rounded (C)" Then
-                        Grid.StartEditing(Row, 1)
-                        Grid.Editor.Text = "1"
-                        Grid.FinishEditing(True)
+                        ' A quantity typed in the cell: the grid's AfterEdit handler, as the window's
+                        ' own summary delete calls it after setting the cell.
+                        Grid.TextMatrix(Row, 1) = "1"
+                        GetType(AddLossPipeForm).GetMethod("GRD_AddLoss_EntranceExits_AfterEdit", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm, {Grid, New C1.Win.C1FlexGrid.RowColEventArgs(Row, 1)})
                     End If
                 Next
                 frm.BTN_OK.PerformClick()
