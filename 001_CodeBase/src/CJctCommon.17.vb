@@ -290,15 +290,18 @@ Partial Friend Class CJctCommon
     ''' <summary>
     ''' Builds the junction's record in the field order ParseData reads: the common data, the
     ''' numbered sections ending with -999, then the type's own data (which begins with its own
-    ''' comma). CustomJctDataOnly is passed to the type, which then writes only the fields a custom
-    ''' junction keeps. Notes are written as their length followed by the raw text, so commas in
-    ''' them survive.
+    ''' comma). With CustomJctDataOnly only the fields a custom junction keeps are written: the
+    ''' type's own, as the custom database record holds them after its raw data sets
+    ''' (CCustomJct.SetUpCustomData). Notes are written as their length followed by the raw text,
+    ''' so commas in them survive.
     ''' </summary>
     Public Function BuildData(Optional ByVal CustomJctDataOnly As Boolean = False) As String
         Dim sb As New System.Text.StringBuilder
         Dim i As Integer
 
         If EXE_Mode Then On Error Resume Next
+
+        If CustomJctDataOnly Then Return mvarInternalType.BuildJctTypeData(True)
 
         sb.Append(CDecimalWrite(ToSTR(JctType)))
         sb.Append("," & CDecimalWrite(ToSTR(mvarNumber)))

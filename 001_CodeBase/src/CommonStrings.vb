@@ -300,7 +300,8 @@ Partial Module CommonStrings
         If String.IsNullOrEmpty(DataString) Then Return True
         SepPos = InStr(System.Math.Max(StartPos, 1), DataString, ",")
         If SepPos = 0 Then Return True
-        Return Len(Trim(Replace(Mid(DataString, SepPos), ",", ""))) = 0
+        ' String.Replace, not the program's Common.Replace, which marks each match with ChrW(21).
+        Return Len(Trim(Mid(DataString, SepPos).Replace(",", ""))) = 0
     End Function
 
     ' Notes are kept on one line: RemoveNotesCRLF writes each line break as LineBreakCode (Chr(21)

@@ -537,6 +537,8 @@ Partial Friend Class CurveFitConfigurationForm
 
         'load the combo boxes
         Call UNITS.LoadUnitsInControl(CMB_ImpellerDiaUnits, 10)
+        ' The highest curve order (4) is the default; a fit lowers it to one less than its points.
+        CMB_CurveOrder.SelectedIndex = CMB_CurveOrder.Items.Count - 1
 
         'load the list boxes
         Call LoadCurveFitTypes(LST_CurveFitType, 0, True)

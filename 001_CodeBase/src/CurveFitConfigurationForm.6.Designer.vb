@@ -242,6 +242,7 @@ Partial Class CurveFitConfigurationForm
 		Me.CMB_CurveOrder.RightToLeft = System.Windows.Forms.RightToLeft.No
 		Me.CMB_CurveOrder.Size = New System.Drawing.Size(80, 21)
 		Me.CMB_CurveOrder.Sorted = True
+		Me.CMB_CurveOrder.Items.AddRange(New Object() {"0", "1", "2", "3", "4"})
 		Me.CMB_CurveOrder.TabIndex = 19
 		'
 		'LST_CurveFitType

@@ -89,13 +89,13 @@ Partial Friend Class PipeForm
         If Len(PipeName) = 0 Then Exit Sub
 
         ' Parent entries are told apart by item name, and their value is the parent index. Other
-        ' entries carry a pipe tag as text.
+        ' entries carry the pipe index as value.
         If CMB_SameAs.SelectedItem.name = "Parent Pipe Data" Then
             SameAsParentIndex = CMB_SameAs.AFTListSelectedValue
             CopyParentData(SameAsParentIndex)
         Else
-            Dim PipeTag As Integer = CInteger(PipeName, False)
-            Dim PipeIndex As Integer = PipeIndexFromTag(PipeTag)
+            Dim PipeIndex As Integer = CMB_SameAs.AFTListSelectedValue
+            Dim PipeTag As Integer = PipeObj(PipeIndex).Number
             ' Copying the pipe onto itself is skipped, and the highlight is then not reset.
             If PipeIndex = CurrentPipeIndex Then Exit Sub            'don't copy current pipe data
             CopyOtherPipe(PipeIndex, PipeTag)

@@ -680,6 +680,58 @@ Partial Friend Class PressureJctForm
 		Me.Close()
 	End Sub
 	
+	''' <summary>
+	''' A custom junction picked from the database list is loaded into the form; "(None)" or no
+	''' selection loads nothing.
+	''' </summary>
+	Private Sub CMB_CustomList_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CMB_CustomList.SelectedIndexChanged
+		Dim CustomIndex As Integer
+		
+		If EXE_Mode Then On Error Resume Next
+		If CMB_CustomList.Text = "(None)" Or CMB_CustomList.SelectedIndex < 0 Then Exit Sub
+		If LoadFlag Then Exit Sub
+		
+		' LoadFlag is cleared here when the name is not found, and by LoadDataFromCustomObj
+		' otherwise.
+		LoadFlag = True
+		CustomIndex = GetCustomCompIndex(CMB_CustomList.Text)
+		If CustomIndex <= 0 Then
+			MsgBox("Could not find specified custom junction type in user database.", MsgBoxStyle.Information, AFTAppName)
+			LoadFlag = False
+			Exit Sub
+		End If
+		Call LoadDataFromCustomObj(CustomIndex)
+	End Sub
+	
+	Public Sub ShowCustomJctEdit(ByRef CustomIndex As Integer)
+		If EXE_Mode Then On Error Resume Next
+		Call LoadDataFromCustomObj(CustomIndex)
+	End Sub
+	
+	''' <summary>
+	''' The custom junction's type data replace the form's, and the form is loaded from them; the
+	''' snapshot of the custom data is taken before the form's sizing and transient entries are
+	''' read back.
+	''' </summary>
+	Private Sub LoadDataFromCustomObj(ByRef CustomIndex As Integer)
+		If EXE_Mode Then On Error Resume Next
+		
+		LoadFlag = True
+		With CustomJctObj(CustomIndex)
+			Call .SetUpCustomData(0, "")
+			Call FormJctObj.SetInternalToCustomJct(CustomJctObj(CustomIndex))
+			OriginalCustomData = FormJctObj.JPresKnown.BuildJctTypeData(True)
+			FormJctObj.CustomName = .CustomName
+			Call TransferOptimizationData()
+			Call TransferTransientData()
+			Call .UnloadCustomData()
+		End With
+		Call Load_PressureJctData()
+		LoadFlag = False
+		
+		If HighlightOn Then ToggleHighlightTwice()
+	End Sub
+	
 	Private Sub ToggleHighlightTwice()
 		If LoadFlag = False Then
 			PressureJctForm_KeyDown(Me, New System.Windows.Forms.KeyEventArgs(System.Windows.Forms.Keys.F2))

@@ -85,7 +85,7 @@ Partial Class ReliefValveForm
     Public WithEvents LBL_OptionalColor As System.Windows.Forms.Label
     Public WithEvents BTN_EditLossGrid As System.Windows.Forms.Button
 
-    ' Creates the form's controls and components; InitializeComponentPart2 to Part4 set them up
+    ' Creates the form's controls and components; InitializeComponentPart1 to Part4 set them up
     ' and place them.
     <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
@@ -410,6 +410,7 @@ Partial Class ReliefValveForm
         CType(Me.PIC_SetPressure, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.PIC_Blowdown, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
+        Me.InitializeComponentPart1()
         Me.InitializeComponentPart2()
         Me.InitializeComponentPart3()
         Me.InitializeComponentPart4()

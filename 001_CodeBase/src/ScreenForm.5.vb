@@ -423,9 +423,9 @@ Partial Friend Class ScreenForm
 
             .LossType = GetOption(FRM_LossModel, -1)
             Select Case .LossType
-                ' K constant and Crane models store 0 as the user loss value. Every other
-                ' model reads TXT_Loss.
-                Case lossModelTypeEnum.losstypeK_Const, lossModelTypeEnum.losstypeCrane
+                ' The resistance curve (Crane) model stores 0 as the user loss value. Every
+                ' other model, the K factor among them, reads TXT_Loss.
+                Case lossModelTypeEnum.losstypeCrane
                     .LossValueUser = 0
                 Case Else
                     .LossValueUser = CSingle(TXT_Loss.Text, False, False)

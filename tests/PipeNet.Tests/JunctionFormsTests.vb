@@ -16,6 +16,16 @@ Public Class JunctionFormsTests
         OpenSpecWindow()
     End Sub
 
+    ' Junction 3 of type JctType between the two pressure junctions, joined by pipes 2 and 3.
+    Private Shared Function AddJunctionBetween(ByVal JctType As JunctionTypeEnum) As Integer
+        Dim Api As New AFTAPI.AFTAPIService
+        Assert.Equal("", Api.AFTAPIAddJctByCoords(JctType, 3, 250, 300))
+        Assert.Equal("", Api.AFTAPIAddPipe(2, 1, 3))
+        Assert.Equal("", Api.AFTAPIAddPipe(3, 3, 2))
+        AutoConnectAll(False)
+        Return JctIndexFromTag(3)
+    End Function
+
     <Fact>
     Public Sub PressureJunctionWindowOkStoresThePressure()
         BuildTwoPressureModel()
@@ -78,6 +88,136 @@ Public Class JunctionFormsTests
         Assert.Empty(Dialogs.Messages)
         Assert.Equal(1, JctObj(J).JOrifice.LossType)
         Assert.Equal(2.5!, JctObj(J).JOrifice.LossValueUser)
+    End Sub
+
+    <Fact>
+    Public Sub PipeWindowCopiesDataFromAnotherPipe()
+        BuildTwoPressureModel()
+        AddJunctionBetween(JunctionTypeEnum.BRANCH)
+        ' Pipe 2 has no length or diameter yet; pipe 1 is 1000 ft long, 0.05 ft inside.
+        Dim Picked As String = Nothing
+        Dialogs.Answer(Of PipeForm)(Sub(f)
+                                        Picked = f.CMB_SameAs.GetItemText(f.CMB_SameAs.Items(0))
+                                        f.CMB_SameAs.SelectedIndex = 0
+                                        f.BTN_OK.PerformClick()
+                                    End Sub)
+        Dialogs.Answer(Of PipeSameAsForm)(Sub(f)
+                                              f.BTN_Select_All.PerformClick()
+                                              f.BTN_OK.PerformClick()
+                                          End Sub)
+        FORMWorkspace.WorkspacePipeIndex = PipeIndexFromTag(2)
+        OpenSpecWindow()
+        Assert.Empty(Dialogs.Messages)
+        Assert.StartsWith("1 ", Picked)
+        With PipeObj(PipeIndexFromTag(2))
+            Assert.Equal(1000.0!, .LengthTotal)
+            Assert.Equal(0.05!, .ID)
+        End With
+    End Sub
+
+    <Fact>
+    Public Sub ScreenWindowStoresAUserK()
+        BuildTwoPressureModel()
+        Dim J As Integer = AddJunctionBetween(JunctionTypeEnum.SCREEN_LOSS)
+        Dialogs.Answer(Of ScreenForm)(Sub(f)
+                                          f.OPT_ScreenType_User.Checked = True
+                                          f.OPT_Loss_KConstant.Checked = True
+                                          f.TXT_Loss.Text = "3.75"
+                                          f.BTN_OK.PerformClick()
+                                      End Sub)
+        OpenJunctionWindow(J)
+        Assert.Empty(Dialogs.Messages)
+        Assert.Equal(1, JctObj(J).JScreen.LossType)
+        Assert.Equal(3.75!, JctObj(J).JScreen.LossValueUser)
+    End Sub
+
+    <Fact>
+    Public Sub ReliefValveWindowStoresItsClosingTypeAndOpensAgain()
+        BuildTwoPressureModel()
+        Dim J As Integer = AddJunctionBetween(JunctionTypeEnum.RELIEF_VALVE)
+        Dialogs.Answer(Of ReliefValveForm)(Sub(f)
+                                               f.OPT_CloseType_Never.Checked = True
+                                               f.TXT_Pressure.Text = "20"
+                                               f.BTN_OK.PerformClick()
+                                           End Sub)
+        OpenJunctionWindow(J)
+        Dim NeverShown As Boolean
+        Dialogs.Answer(Of ReliefValveForm)(Sub(f)
+                                               NeverShown = f.OPT_CloseType_Never.Checked
+                                               f.BTN_Cancel.PerformClick()
+                                           End Sub)
+        OpenJunctionWindow(J)
+        Assert.Empty(Dialogs.Messages)
+        ' Opening "Instant" (0), closing "Never" (3).
+        Assert.Equal(0, JctObj(J).JReliefValve.OpeningType)
+        Assert.Equal(3, JctObj(J).JReliefValve.ClosingType)
+        Assert.Equal(20.0!, JctObj(J).JReliefValve.CrackPressure)
+        Assert.True(NeverShown)
+    End Sub
+
+    <Fact>
+    Public Sub CustomJunctionPickedFillsThePressureJunctionWindow()
+        BuildTwoPressureModel()
+        ' Junction 1 (14.8 psia, 68 deg. F) saved through Database, Add Component.
+        SelectObjectGraphics(JctIndexFromTag(1))
+        Dialogs.Answer(Of DataAddForm)(Sub(f)
+                                           f.TXT_Name.Text = "Supply"
+                                           f.BTN_OK.PerformClick()
+                                       End Sub)
+        FORMMDI.MNU_DatabaseAdd()
+        Dim Api As New AFTAPI.AFTAPIService
+        Assert.Equal("", Api.AFTAPIAddJctByCoords(JunctionTypeEnum.PRESSURE_KNOWN, 3, 700, 100))
+        Dim J As Integer = JctIndexFromTag(3)
+        Dim Filled As String = Nothing
+        Dialogs.Answer(Of PressureJctForm)(Sub(f)
+                                               f.CMB_CustomList.SelectedIndex = f.CMB_CustomList.FindStringExact("Supply")
+                                               Filled = f.TXT_Pressure.Text & " " & f.CMB_PressureUnits.Text
+                                               f.BTN_OK.PerformClick()
+                                           End Sub)
+        OpenJunctionWindow(J)
+        Assert.Empty(Dialogs.Messages)
+        Assert.Equal("14.8 psia", Filled)
+        Assert.Equal(14.8!, JctObj(J).JPresKnown.Pressure)
+        Assert.Equal(68.0!, JctObj(J).JPresKnown.Temperature)
+        ' Nothing was changed after the pick, so the junction stays the database's component.
+        Assert.Equal("Supply", JctObj(J).CustomName)
+    End Sub
+
+    <Fact>
+    Public Sub CompressorCurveIsFittedToTypedPoints()
+        BuildTwoPressureModel()
+        Dim J As Integer = AddJunctionBetween(JunctionTypeEnum.PUMP)
+        Dialogs.Answer(Of PumpForm)(Sub(f)
+                                        f.BTN_PumpConfig.PerformClick()
+                                        f.BTN_OK.PerformClick()
+                                    End Sub)
+        ' Three points of dP = 10 - 0.5 Q - 0.1 Q^2 (Q in lbm/sec, dP in psid): Q = 0, 2, 4 give
+        ' 10, 10 - 1 - 0.4 = 8.6 and 10 - 2 - 1.6 = 6.4. The order offered first (4) is lowered to
+        ' 2 for three points, and the fit gives the quadratic back.
+        Dialogs.Answer(Of CurveFitConfigurationForm)(
+            Sub(f)
+                f.TAB_Data.SelectedTab = f.TAB_PumpData
+                Dim Points()() As String = {New String() {"0", "10"}, New String() {"2", "8.6"}, New String() {"4", "6.4"}}
+                For i As Integer = 0 To 2
+                    For Col As Integer = 1 To 2
+                        ' Rows 1 and 2 hold the labels and units.
+                        f.GRD_Data.StartEditing(3 + i, Col)
+                        f.GRD_Data.EditText = Points(i)(Col - 1)
+                        f.GRD_Data.FinishEditing(True)
+                    Next
+                Next
+                f.BTN_PerformCurveFit.PerformClick()
+                f.BTN_OK.PerformClick()
+            End Sub)
+        OpenJunctionWindow(J)
+        Assert.Empty(Dialogs.Messages)
+        Assert.Equal(1, JctObj(J).JPump.NumConfigs)
+        With JctObj(J).JPump.PumpConfig(1)
+            Assert.Equal(3, .NumCurveFitConsts)
+            Assert.Equal(10.0, .CurveFitConstant(0), 4)
+            Assert.Equal(-0.5, .CurveFitConstant(1), 4)
+            Assert.Equal(-0.1, .CurveFitConstant(2), 4)
+        End With
     End Sub
 
 End Class
