@@ -58,6 +58,8 @@ Friend Class CJctPressureKnown
     Private mvarEventSecondLocation(1) As Integer
     Private mvarEventSecondObject(1) As Integer
     Private mvarTransientSpecialCondition As Integer
+    ' The steady pressure (psia) at the start of a time simulation.
+    Private mvarSteadyPressureSolver As Single
     Private mvarOptimizeFlag As Integer
     Public JctCostDBDesc As String
     Private mvarNumMDParameters As Integer
@@ -838,10 +840,28 @@ Friend Class CJctPressureKnown
         If UnitsExist(TemperatureUnits) Then TemperatureSolver = ConvertTemperature(Temperature, TemperatureUnits, "")
     End Sub
 
+    ''' <summary>
+    ''' Keeps the steady pressure (psia) that the transient pressures given in percent refer to.
+    ''' </summary>
     Public Sub SetupTransientData(Optional ByRef ClearMessagesFlag As Boolean = True)
+        mvarSteadyPressureSolver = PressureSolver
     End Sub
 
+    ''' <summary>
+    ''' The pressure of the first transient table at the simulation time (time data only, not
+    ''' events): in the table's pressure units, or in percent of the steady pressure. A transient
+    ''' special condition or a table that doesn't vary keeps the steady pressure.
+    ''' </summary>
     Public Sub TransientUpdate()
+        Dim Value As Single
+        If TransientSpecialCondition <> 0 Or AbsoluteTime <> 0 Then Exit Sub
+        If Not mvarTransientData(0).YDataVaries(1) Then Exit Sub
+        Value = SolveMod.TransientTableValue(mvarTransientData(0), RepeatTransient(0))
+        If PctDependentValues = 0 Then
+            PressureSolver = UNITS.ConvertPressure(Value, mvarTransientData(0).YUnits(1), "", -1)
+        Else
+            PressureSolver = mvarSteadyPressureSolver * Value / 100
+        End If
     End Sub
 
     Public Sub TransferXTSAndGSCValuesToSolver(ByRef solverValueType As solverValueTypeEnum, Optional ByRef GSCParameter As Integer = 0, Optional ByRef ValueToSet As Single = 0)

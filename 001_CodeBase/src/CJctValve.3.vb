@@ -287,7 +287,13 @@ Partial Friend Class CJctValve
         End If
 
     End Sub
+    ''' <summary>
+    ''' A time simulation varies the loss value when the first transient table varies and no
+    ''' transient special condition is set; the steady loss value is the one the percents refer to.
+    ''' </summary>
     Public Sub SetupTransientData(Optional ByRef ClearMessagesFlag As Boolean = True)
+        TransientExists = (TransientSpecialCondition = 0) AndAlso mvarTransientData(0).YDataVaries(1)
+        mvarSteadyLossValueSolver = mvarSolverLossValue
     End Sub
     ''' <summary>
     ''' The value is taken ByRef as Double, and callers in this class pass Single properties.

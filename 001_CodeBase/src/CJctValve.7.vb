@@ -283,8 +283,19 @@ Partial Friend Class CJctValve
         NumTransientDataTypes = 0
     End Sub
 
+    ''' <summary>
+    ''' The loss value (in the valve's loss type: Cv, Kv or K) of the first transient table at the
+    ''' simulation time (time data only, not events), or its percent of the steady value.
+    ''' </summary>
     Public Sub TransientUpdate()
-
+        Dim Value As Single
+        If Not TransientExists Or AbsoluteTime <> 0 Then Exit Sub
+        Value = SolveMod.TransientTableValue(mvarTransientData(0), RepeatTransient(0))
+        If PctDependentValues = 0 Then
+            mvarSolverLossValue = Value
+        Else
+            mvarSolverLossValue = mvarSteadyLossValueSolver * Value / 100
+        End If
     End Sub
 
 	Public Function SteadyTransientConsistent(ByRef ParentObj As CJctCommon, ByRef ErrorMessage As String) As Boolean

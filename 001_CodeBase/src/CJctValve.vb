@@ -119,6 +119,8 @@ Partial Friend Class CJctValve
     Private mvarStoredPctOpen As Single
 
     Public TransientExists As Boolean
+    ' The steady loss value of a time simulation (SetupTransientData).
+    Private mvarSteadyLossValueSolver As Single
 
     Public SteadyCv As Single
     Public SteadyKv As Single

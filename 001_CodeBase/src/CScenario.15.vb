@@ -166,7 +166,27 @@ Partial Friend Class CScenario
 
     End Sub
 
+    ''' <summary>
+    ''' Writes the stored transient control lines as one section, as the cost settings are written:
+    ''' nothing when no lines are stored, "[TRANSIENT CONTROL]" for scenario 1, a header with the
+    ''' scenario's number and Name for the others.
+    ''' </summary>
     Public Sub WriteScenarioTransientControl(ByRef FileNum As Integer, ByRef ScenarioNum As Integer)
+
+        If EXE_Mode Then On Error Resume Next
+        Dim Counter As Integer
+
+        If mvarNumTransientControlLines = 0 Then Exit Sub
+
+        PrintLine(FileNum, "")
+        If ScenarioNum = 1 Then
+            PrintLine(FileNum, "[TRANSIENT CONTROL]")
+        Else
+            PrintLine(FileNum, "[TRANSIENT CONTROL -- SCENARIO #" & ToSTR(ScenarioNum) & " -- " & Me.Name & "]")
+        End If
+        For Counter = 1 To mvarNumTransientControlLines
+            PrintLine(FileNum, mvarTransientControlDataName(Counter) & "= " & mvarTransientControlDataLine(Counter))
+        Next Counter
 
     End Sub
 
@@ -174,7 +194,26 @@ Partial Friend Class CScenario
 
     End Sub
 
+    ''' <summary>
+    ''' Reads the transient control lines that WriteScenarioTransientControl wrote (scenario 1 also
+    ''' under the numbered header); BuildTransientControlData takes the settings from them.
+    ''' </summary>
     Public Sub ReadScenarioTransientControl(ByRef FileNum As Integer, ByRef ScenarioNum As Integer, ByRef ErrLocation As String)
+
+        If GlobalMod.EXE_Mode Then On Error Resume Next
+        ErrLocation = "Scenario Transient Control"
+        Dim Heading As String = "[TRANSIENT CONTROL -- SCENARIO #" & ToSTR(ScenarioNum) & " -- " & Name & "]"
+
+        mvarNumTransientControlLines = 0
+        If ScenarioNum = 1 Then Call NEWLoadHeadingData(FileNum, "[TRANSIENT CONTROL]", mvarNumTransientControlLines, False, False, True)
+        If mvarNumTransientControlLines = 0 Then Call NEWLoadHeadingData(FileNum, Heading, mvarNumTransientControlLines, False, False, True)
+        If mvarNumTransientControlLines > 0 Then
+            ReDim mvarTransientControlDataName(mvarNumTransientControlLines)
+            ReDim mvarTransientControlDataLine(mvarNumTransientControlLines)
+            Call ReturnLinesStored(mvarTransientControlDataName, mvarTransientControlDataLine)
+        End If
+
+        ErrLocation = ""
 
     End Sub
 

@@ -125,6 +125,11 @@ ErrHandler:
         End If
     End Sub
 
+    ''' <summary>True when the open file holds parameter ParamType of the objects of ObjectType.</summary>
+    Public Function HoldsParameter(ByVal ObjectType As GlobalMod.TransObjTypeEnum, ByVal ParamType As Integer) As Boolean
+        Return FileIsOpen AndAlso ParameterOK(ObjectType, 0, ParamType, 0)
+    End Function
+
     Private Function ParameterOK(ByRef ObjectType As GlobalMod.TransObjTypeEnum, ByRef ObjectIndex As Integer, ByRef ParamType As Integer, ByRef CheckFluidID As Integer) As Boolean
         Dim i As Integer
         Dim bOK As Boolean = False

@@ -635,6 +635,7 @@ Partial Class GraphDataForm
         '
         'opt_XTSTimeRange_AllTimes
         '
+        Me.opt_XTSTimeRange_AllTimes.Checked = True
         Me.opt_XTSTimeRange_AllTimes.Cursor = System.Windows.Forms.Cursors.Default
         Me.opt_XTSTimeRange_AllTimes.Dock = System.Windows.Forms.DockStyle.Left
         Me.opt_XTSTimeRange_AllTimes.ForeColor = System.Drawing.SystemColors.ControlText

@@ -88,11 +88,11 @@ Partial Friend Class GraphDataForm
             If NumberOfComponentTypes(JunctionTypeEnum.TANK) > 0 Then
                 .AFTListAdd("Reservoir", objtypesEnum.objtypeTankTransient)
             End If
-            ' Pipes and general junctions are always listed, so the pipe entry always exists to be
-            ' selected. Other kinds appear only when the model holds at least one of them.
-            .SelectedIndex = cmb_XTSTypes.AFTListGetIndex(objtypesEnum.objtypePipeTransient)
-
             .BindEnd()
+            ' Pipes and general junctions are always listed, so the pipe entry always exists to be
+            ' selected (once the list is bound). Other kinds appear only when the model holds at
+            ' least one of them.
+            .SelectedIndex = cmb_XTSTypes.AFTListGetIndex(objtypesEnum.objtypePipeTransient)
         End With
 
     End Sub

@@ -195,6 +195,11 @@ Partial Friend Class GraphDataForm
             cmb_ProfileAnimationTimeUnits.Visible = True
             lbl_GradelineAnimationTimeUnits.Visible = True
             cmb_GradelineAnimationTimeUnits.Visible = True
+            ' The animation's time units, the transient control's to begin with.
+            Load_Time_Units(cmb_ProfileAnimationTimeUnits)
+            Load_Time_Units(cmb_GradelineAnimationTimeUnits)
+            cmb_ProfileAnimationTimeUnits.AFTListSetSelectedItem(TransientControl.TimeUnits, True)
+            cmb_GradelineAnimationTimeUnits.AFTListSetSelectedItem(TransientControl.TimeUnits, True)
 
         Else
             lbl_ProfileAnimate.Visible = False
@@ -684,9 +689,14 @@ ByVal e As System.Windows.Forms.ItemCheckEventArgs) Handles chklst_PvSMultiplePu
     End Sub
 
 
+    ''' <summary>
+    ''' A time simulation graph's object type: its objects and their parameters are listed.
+    ''' </summary>
     Private Sub LST_TransientXTSTypes_SelectedIndexChanged(ByVal eventSender As System.Object, _
                                                            ByVal eventArgs As System.EventArgs) Handles cmb_XTSTypes.SelectedIndexChanged
-
+        If cmb_XTSTypes.SelectedIndex < 0 Then Exit Sub
+        LoadTransientObjects()
+        cmb_XTSParameterFilter_SelectedIndexChanged(cmb_XTSParameterFilter, Nothing)
     End Sub
 
 

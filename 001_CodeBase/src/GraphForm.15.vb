@@ -324,6 +324,9 @@ Partial Friend Class GraphForm
         LBL_Time.Text = CurrentTime.ToString("N" & TimeLabelDecimals) & " " & TransientControl.TimeUnits
         LBL_TimeStep.Text = CStr(CurrentStep)
         Try
+            ' An animation of the output takes its values from the transient output file, open
+            ' while the step is drawn as while the graph was made.
+            If AnimationType = paramValEnum.paramValAnimateOutfile Then TransOutFile.OpenFile(False, -1, False)
             Select Case PlotType
                 Case PlotTypeEnum.PlotTypeProfile
                     GraphGrTransObj.PlotProfile(CurrentTime, CurrentStep, False)
@@ -333,6 +336,7 @@ Partial Friend Class GraphForm
         Catch ex As Exception
             WriteLog(ex)
         End Try
+        If AnimationType = paramValEnum.paramValAnimateOutfile Then TransOutFile.CloseFile(False)
         UpdateTime()
         GRA_Data.Invalidate()
     End Sub

@@ -66,7 +66,21 @@ Partial Module IOFILES
         End If
     End Function
 
+    ''' <summary>
+    ''' The transient control preferences of the INI file (heading [Transient Control Preferences],
+    ''' read by ReadTransientControlFromFile); without the heading the settings keep their values.
+    ''' </summary>
     Public Sub Read_INI_TransientControlPreferences(ByRef LocalTransientControlUDT As TransientControlStyle)
+
+        Dim Heading As String = "[Transient Control Preferences]"
+        Dim ErrText As String = ""
+        Dim FileNum, FoundHeading As Integer
+
+        FileNum = FreeFile()
+        FileOpen(FileNum, INI_FileName, OpenMode.Input, OpenAccess.Default, OpenShare.Shared)
+        Call LoadHeadingData(FileNum, Heading, FoundHeading, False, False)
+        If FoundHeading <> 0 Then Call ReadTransientControlFromFile(LocalTransientControlUDT, ErrText)
+        FileClose(FileNum)
 
     End Sub
 

@@ -537,6 +537,7 @@ Partial Public Class MDI_Form
     Public Sub MNU_AnalysisTime()
         If XTSEnabled Then
             MNU_AnalysisTypeIndex(If(AnalysisType = analysisTypeEnum.analysisTypeSteady, 2, 1))
+            If AnalysisType = analysisTypeEnum.analysisTypeTransientXTS Then MNU_AnalysisTransientControl()
         Else
             MNU_AnalysisTypeIndex(1)
         End If
@@ -644,10 +645,12 @@ Partial Public Class MDI_Form
     End Sub
 
     ''' <summary>
-    ''' Transient control: this version has no transient control window (its settings come from
-    ''' the INI, Read_INI_TransientControlPreferences).
+    ''' Transient control: the time simulation's start and stop time, time step and output
+    ''' frequency.
     ''' </summary>
     Public Sub MNU_AnalysisTransientControl()
+        Dim TempForm As New TransientControlForm
+        TempForm.ShowDialog(Me)
     End Sub
 
     ''' <summary>

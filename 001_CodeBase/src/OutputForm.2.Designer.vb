@@ -193,7 +193,7 @@ Partial Class OutputForm
         Me.LBL_TimeStep.Location = New System.Drawing.Point(0, 1)
         Me.LBL_TimeStep.Name = "LBL_TimeStep"
         Me.LBL_TimeStep.RightToLeft = System.Windows.Forms.RightToLeft.No
-        Me.LBL_TimeStep.Size = New System.Drawing.Size(33, 16)
+        Me.LBL_TimeStep.Size = New System.Drawing.Size(160, 16)
         Me.LBL_TimeStep.TabIndex = 34
         Me.LBL_TimeStep.Text = "Time: "
         Me.ToolTip1.SetToolTip(Me.LBL_TimeStep, "Time (in seconds) of Currently Displayed Output")

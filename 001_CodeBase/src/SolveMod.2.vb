@@ -235,6 +235,7 @@ Partial Module SolveMod
                 Continue For
             End If
             V = PipeValue(p, ParamID, Kind)
+            If TimeStep >= 0 Then V = TransientStepValue(TransObjTypeEnum.TransObjTypePipe, p, ParamID, TimeStep, V)
             If ConvertUnits Then
                 Dim PAmb As Single = -1
                 If Kind = ValueKindEnum.kPressure Then PAmb = GetPAmbientAt(PressureAmbientLocationEnum.UseElevation, 0, 0, PipeObj(p).PipeElevationFeet(1), 0)
@@ -257,6 +258,7 @@ Partial Module SolveMod
                 Continue For
             End If
             V = JctValue(j, ParamID, Kind)
+            If TimeStep >= 0 Then V = TransientStepValue(TransObjTypeEnum.TransObjTypeJct, j, ParamID, TimeStep, V)
             If ConvertUnits Then
                 Dim PAmb As Single = -1
                 If Kind = ValueKindEnum.kPressure Then PAmb = GetPAmbientAt(PressureAmbientLocationEnum.UseElevation, 0, 0, JctObj(j).JctElevation(1), 0)

@@ -58,6 +58,7 @@ Partial Module SolveMod
     Public Sub ViewResults(ByVal CalledFromStart As Boolean, ByVal PrintOnly As Boolean, ByVal UpdateWindows As Boolean, ByVal TimeStep As Integer)
         If FORMOutput Is Nothing Then Exit Sub
         If OutputData.IsThereOutput = 0 Then Exit Sub
+        OutputTimeStep = ShowOutputTimeStep(TimeStep)
 
         Call SortOutputByTag()
         Call FillOutputTable(FORMOutput.GRD_PipeOutput, True)
@@ -157,9 +158,9 @@ Partial Module SolveMod
                 End If
                 ReDim Values(0)
                 If IsPipe Then
-                    GetPipeOutputVars(Values, ParamID, Units, -1, False, True, -1, False, 3)
+                    GetPipeOutputVars(Values, ParamID, Units, -1, False, True, OutputTimeStep, False, 3)
                 Else
-                    GetJctOutputVars(Values, ParamID, Units, -1, True, -1, False, 3)
+                    GetJctOutputVars(Values, ParamID, Units, -1, True, OutputTimeStep, False, 3)
                 End If
                 For r = 1 To NumObjs
                     If IsPipe Then Idx = PipeOutputOrder(r) Else Idx = JctOutputOrder(r)

@@ -226,6 +226,8 @@ Module SolveMod
                     Else
                         Call SolveDesignSearch(ShowProgress)
                     End If
+                ElseIf IsTransientRun(RunType) Then
+                    Call SolveTransient(ShowProgress, Msg)
                 Else
                     Call SolveNetwork(ShowProgress)
                 End If

@@ -676,7 +676,13 @@ Friend Class cGraphTransient
                                     PipeValue = TempOffSetY + TempFactorY * GetSingleValue(ProfilePlots(XPipeCount), PipeIndex, x1, TempOutputParameter, TimeStep)
 
                                 ElseIf ProfilePlots(XPipeCount) = paramValEnum.paramValSteadyState Then
-                                    PipeValue = TempOffSetY + TempFactorY * GetInternalParameter(PipeIndex, x1, TempOutputParameter)
+                                    If FORMMDI.AnalysisType = analysisTypeEnum.analysisTypeTransientXTS AndAlso TransOutFile.FileIsOpen Then
+                                        ' A time simulation's steady state is its first written
+                                        ' step (the solution in memory is its last).
+                                        PipeValue = TempOffSetY + TempFactorY * GetSingleValue(paramValEnum.paramValAnimateOutfile, PipeIndex, x1, TempOutputParameter, 0)
+                                    Else
+                                        PipeValue = TempOffSetY + TempFactorY * GetInternalParameter(PipeIndex, x1, TempOutputParameter)
+                                    End If
 
                                 ElseIf ProfilePlots(XPipeCount) = paramValEnum.paramValDesignAlertMax OrElse ProfilePlots(XPipeCount) = paramValEnum.paramValDesignAlertMin Then
                                     ' The max query fills InletDesignAlertText and the min query
@@ -1242,12 +1248,14 @@ Friend Class cGraphTransient
         Dim Projectsummary() As Double
         Dim ConvertUnits As Boolean
 
+        ' Friction factor and mass flow have one value for the whole pipe (its inlet parameter);
+        ' the other parameters take the outlet parameter at the pipe's last station.
         Select Case OutputParameter
             Case GraphProfileEnum.GraphProfileFrictionFactor, _
             GraphProfileEnum.GraphProfileMassFlowrate
                 ConvertUnits = True
             Case Else
-                ConvertUnits = True
+                ConvertUnits = False
         End Select
         If PipeSeg = 0 Or ConvertUnits = True Then
             Inlet = GRAPHICS.PipeProfileParameters(CInt(OutputParameter)).InletPipeOutputType
@@ -1287,8 +1295,22 @@ Friend Class cGraphTransient
 
     End Sub
 
+    ''' <summary>
+    ''' The largest or smallest value over all written times of the transient output file at a
+    ''' pipe's end station: the inlet parameter at station 0, the outlet parameter at the last
+    ''' (friction factor and mass flow have one value for the whole pipe, its inlet parameter).
+    ''' </summary>
     Private Function GetMaxMinValue(ByRef PipeIndex As Integer, ByRef PipeSeg As Integer, ByRef OutputParameter As GraphProfileEnum, Optional ByRef MaxMin As MaxMinEnum = MaxMinEnum.MinFlag) As Single
+        Dim Param As Integer
 
+        With GRAPHICS.PipeProfileParameters(CInt(OutputParameter))
+            If PipeSeg = 0 Or OutputParameter = GraphProfileEnum.GraphProfileFrictionFactor Or OutputParameter = GraphProfileEnum.GraphProfileMassFlowrate Then
+                Param = .InletPipeOutputType
+            Else
+                Param = .OutletPipeOutputType
+            End If
+        End With
+        Return TransOutFile.GetMaxMinValue(TransObjTypeEnum.TransObjTypePipe, PipeIndex, Param, MaxMin)
 
     End Function
     '-------------------------------------------------------------------------------------------------------

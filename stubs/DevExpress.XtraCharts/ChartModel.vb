@@ -462,8 +462,10 @@ Namespace DevExpress.XtraCharts
         Public Property AlwaysShowZeroLevel As Boolean
         Public Property SideMarginsValue As Double
 
+        ''' <summary>The set minimum, or (Auto) the one the chart took from its data.</summary>
         Public Property MinValue As Object
             Get
+                If Auto Then Return CObj(MinValueInternal)
                 Return If(mMin, CObj(MinValueInternal))
             End Get
             Set(value As Object)
@@ -475,6 +477,7 @@ Namespace DevExpress.XtraCharts
 
         Public Property MaxValue As Object
             Get
+                If Auto Then Return CObj(MaxValueInternal)
                 Return If(mMax, CObj(MaxValueInternal))
             End Get
             Set(value As Object)
