@@ -167,6 +167,8 @@ Partial Class CostDatabaseForm
         Next i
         Call HideTabs()
         Call LoadPipeMaterials()
+        Call ClearOptions(FRM_Sort)
+        OPT_Sort_MaterialSizeType.Checked = True
         Call LoadJctsInDB()
         Call FillJctTree()
         Call LoadAddLosses()

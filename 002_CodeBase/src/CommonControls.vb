@@ -575,6 +575,9 @@ DoReturn:
 
         Dim i As RadioButton
 
+        ' The main program passes the frame that holds the options.
+        If TypeOf opts Is Control Then opts = CType(opts, Control).Controls.OfType(Of RadioButton)().ToArray()
+
         For Each i In opts
             i.Checked = False
         Next i
