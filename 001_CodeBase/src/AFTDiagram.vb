@@ -467,7 +467,8 @@ Friend Class AFTDiagram
         e.HasMorePages = Page.HasMorePages AndAlso (RENVEVIAMaxPrintPages < 0 OrElse mPageNumber < RENVEVIAMaxPrintPages)
     End Sub
 
-    ' Prints queued objects from where the last page stopped until the page is full.
+    ' Prints queued objects (text, tables, pictures) from where the last page stopped until the page
+    ' is full.
     Private Sub PrintCustomPage(ByVal e As Printing.PrintPageEventArgs)
         Dim g As System.Drawing.Graphics = e.Graphics
         Dim Area As Rectangle = e.MarginBounds
@@ -501,6 +502,14 @@ Friend Class AFTDiagram
                     mCustomRow += 1
                 End While
                 mCustomRow = 0
+            ElseIf TypeOf o Is Image Then
+                ' A picture (a graph) starts a page and fills what is left of it, scaled to fit with
+                ' its proportions kept.
+                If y > Area.Top Then Exit While
+                Dim img As Image = CType(o, Image)
+                Dim f As Single = Math.Min(Area.Width / img.Width, (Area.Bottom - y) / img.Height)
+                g.DrawImage(img, Area.Left, y, img.Width * f, img.Height * f)
+                y += img.Height * f
             End If
             mCustomIndex += 1
         End While

@@ -1075,7 +1075,7 @@ Friend Class BillForm
         Next Ctr
         'Shift the arrays to push all the blank space to the right.
         Sort_String_Array(TempPipeString, MaxPipeIndex)
-        SortStringArrayWithIntegerDescending(LengthStr, TempPipeID, MaxPipeIndex)
+        SortStringArrayWithIntegerAscending(LengthStr, TempPipeID, MaxPipeIndex)
 
 
         ' Save the list of all those materials and diameters that are needed for data summary. Ie the list where "None" was deleted (the "None's" simply are forced to the right).

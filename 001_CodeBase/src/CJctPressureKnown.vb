@@ -824,8 +824,29 @@ Friend Class CJctPressureKnown
         If Not Defined Then JctPropertiesOK = False
     End Function
 
+    ''' <summary>
+    ''' A change instruction from outside (the Excel change data): the pressure setting, or the
+    ''' temperature while heat transfer is modeled, in the junction's own units, as the tank takes
+    ''' its surface pressure and temperature. A value that is not above absolute zero is refused.
+    ''' </summary>
     Public Function ChangeJctSpecificParams(ByRef PrameterID As COMPDATA.ChangeParamsEnum, ByRef ChangeCode As COMPDATA.ChangeCodeEnum, ByRef NewSingleParam As Single, ByRef NewIntParam As Integer, ByRef NewStringParam As String) As COMPDATA.ChangeObjErrorEnum
-        ChangeJctSpecificParams = COMPDATA.ChangeObjErrorEnum.chngerrInvalidParamID
+        Dim NewValue As Single
+        ChangeJctSpecificParams = COMPDATA.ChangeObjErrorEnum.chngerrNone
+        Select Case PrameterID
+            Case COMPDATA.ChangeParamsEnum.prmJctPresKnownPressureSet
+                NewValue = Pressure
+                ChangeSingleValue(ChangeCode, NewSingleParam, NewValue, ChangeJctSpecificParams)
+                If ChangeJctSpecificParams <> COMPDATA.ChangeObjErrorEnum.chngerrNone Then Exit Function
+                If UNITS.ConvertPressure(NewValue, PressureUnits, "psia", -1) > 0 Then Pressure = NewValue Else ChangeJctSpecificParams = COMPDATA.ChangeObjErrorEnum.chngerrParamValueInvalid
+            Case COMPDATA.ChangeParamsEnum.prmJctPresKnownTemp
+                If Not IsHeatTransferModeled() Then Return COMPDATA.ChangeObjErrorEnum.chngerrParamConflict
+                NewValue = Temperature
+                ChangeSingleValue(ChangeCode, NewSingleParam, NewValue, ChangeJctSpecificParams)
+                If ChangeJctSpecificParams <> COMPDATA.ChangeObjErrorEnum.chngerrNone Then Exit Function
+                If ConvertTemperature(NewValue, TemperatureUnits, "deg. R") > 0 Then Temperature = NewValue Else ChangeJctSpecificParams = COMPDATA.ChangeObjErrorEnum.chngerrParamValueInvalid
+            Case Else
+                ChangeJctSpecificParams = COMPDATA.ChangeObjErrorEnum.chngerrInvalidParamID
+        End Select
     End Function
 
     ''' <summary>

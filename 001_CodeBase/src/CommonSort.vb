@@ -14,23 +14,37 @@ Partial Module CommonSort
         Array.Sort(AInteger, 1, Size)
     End Sub
 
+    ' Sorts AString from smallest to largest and moves BInteger's elements along with it.
+    Friend Sub SortStringArrayWithIntegerAscending(ByVal AString() As String, ByVal BInteger() As Integer, ByVal Size As Integer)
+        SortWithIntegers(AString, BInteger, Size, False, StringComparer.Ordinal)
+    End Sub
+
+    ' Sorts ASingle from smallest to largest and moves BInteger's elements along with it.
+    Friend Sub SortSingleArrayWithIntegerAscending(ByVal ASingle() As Single, ByVal BInteger() As Integer, ByVal Size As Integer)
+        SortWithIntegers(ASingle, BInteger, Size, False, Comparer(Of Single).Default)
+    End Sub
+
     ' Sorts AString from largest to smallest and moves BInteger's elements along with it.
     Friend Sub SortStringArrayWithIntegerDescending(ByVal AString() As String, ByVal BInteger() As Integer, ByVal Size As Integer)
-        If Size < 2 Then Exit Sub
-        Dim Order() As Integer = Enumerable.Range(1, Size).OrderByDescending(Function(i) AString(i), StringComparer.Ordinal).ToArray()
-        Dim Keys() As String = Order.Select(Function(i) AString(i)).ToArray()
-        Dim Items() As Integer = Order.Select(Function(i) BInteger(i)).ToArray()
-        Array.Copy(Keys, 0, AString, 1, Size)
-        Array.Copy(Items, 0, BInteger, 1, Size)
+        SortWithIntegers(AString, BInteger, Size, True, StringComparer.Ordinal)
     End Sub
 
     ' Sorts ASingle from largest to smallest and moves BInteger's elements along with it.
     Friend Sub SortSingleArrayWithIntegerDescending(ByVal ASingle() As Single, ByVal BInteger() As Integer, ByVal Size As Integer)
+        SortWithIntegers(ASingle, BInteger, Size, True, Comparer(Of Single).Default)
+    End Sub
+
+    Private Sub SortWithIntegers(Of T)(ByVal AKey() As T, ByVal BInteger() As Integer, ByVal Size As Integer, ByVal Descending As Boolean, ByVal KeyComparer As IComparer(Of T))
         If Size < 2 Then Exit Sub
-        Dim Order() As Integer = Enumerable.Range(1, Size).OrderByDescending(Function(i) ASingle(i)).ToArray()
-        Dim Keys() As Single = Order.Select(Function(i) ASingle(i)).ToArray()
+        Dim Order() As Integer
+        If Descending Then
+            Order = Enumerable.Range(1, Size).OrderByDescending(Function(i) AKey(i), KeyComparer).ToArray()
+        Else
+            Order = Enumerable.Range(1, Size).OrderBy(Function(i) AKey(i), KeyComparer).ToArray()
+        End If
+        Dim Keys() As T = Order.Select(Function(i) AKey(i)).ToArray()
         Dim Items() As Integer = Order.Select(Function(i) BInteger(i)).ToArray()
-        Array.Copy(Keys, 0, ASingle, 1, Size)
+        Array.Copy(Keys, 0, AKey, 1, Size)
         Array.Copy(Items, 0, BInteger, 1, Size)
     End Sub
 

@@ -333,7 +333,8 @@ Friend Class ExcelForm
 
         Dim tagname As String = ""
         Dim PipeList As New SortedList(Of Integer, String)
-        For Each Pipe As CPipe In GlobalMod.PipeObj
+        ' The object arrays are 1-based: entry 0 holds no pipe or junction of the model.
+        For Each Pipe As CPipe In GlobalMod.PipeObj.Skip(1)
             If Pipe Is Nothing Then Continue For
             ' Keys are object numbers; SortedList.Add throws on a repeated number, and the combo
             ' lists objects in ascending number order.
@@ -352,7 +353,7 @@ Friend Class ExcelForm
         JctReservoirList = New SortedList(Of Integer, String)
         ObjLists.Add(-6, JctReservoirList)
 
-        For Each Jct As CJctCommon In GlobalMod.JctObj
+        For Each Jct As CJctCommon In GlobalMod.JctObj.Skip(1)
             If Jct Is Nothing Then Continue For
 
             'all JUNSETTYPEEnum.JCTType junctions
@@ -1117,7 +1118,9 @@ Friend Class ExcelForm
 
             If res = DialogResult.OK Then
                 tb_ex_export.UserData = .FileName
-                ExcelExportObject.WorkBookPath = .FileName
+                ' The export writes to the workbook named WorkBookFileName in the folder WorkBookPath.
+                ExcelExportObject.WorkBookPath = IO.Path.GetDirectoryName(.FileName)
+                ExcelExportObject.WorkBookFileName = IO.Path.GetFileName(.FileName)
                 blFileSelected = True
             Else
                 blFileSelected = False
@@ -1202,7 +1205,7 @@ Friend Class ExcelForm
     End Sub
 
     Private Sub tb_ex_Path_Click(sender As Object, e As C1.Win.C1Command.ClickEventArgs) Handles tb_ex_Path.Click
-
+        GetFileName()
     End Sub
 
 End Class

@@ -10,9 +10,10 @@ Option Explicit On
 Friend Module Graph
 
     ''' <summary>
-    ''' Folders of the graph list, keyed by folder name. The default folder has the key "".
+    ''' Folders of the graph list, keyed by folder name. The default folder has the key "", from
+    ''' the start on.
     ''' </summary>
-    Public CurrentGraphGroups As New Dictionary(Of String, CGraphGroup)
+    Public CurrentGraphGroups As New Dictionary(Of String, CGraphGroup) From {{"", New CGraphGroup("") With {.DisplayName = "My Graphs"}}}
 
     ''' <summary>
     ''' Status window shown while a graph is generated; its cancel button stops the run.

@@ -295,9 +295,17 @@ Partial Friend Class GraphForm
         ' The panels become the hosted controls of these commands.
         tb_gr_timeFontSize.Control = pnlFontTime
         tb_gr_TimeDecimalPlaces.Control = pnlTimeDecimals
+        tb_gr_Text.Control = pnlText
+        tb_gr_Font.Control = pnlFont
+        tb_gr_Scale.Control = pnlScale
+        tb_gr_LegendAlign.Control = pnlLegend
 
         pnlFontTime.SendToBack()
         pnlTimeDecimals.SendToBack()
+        pnlText.SendToBack()
+        pnlFont.SendToBack()
+        pnlScale.SendToBack()
+        pnlLegend.SendToBack()
         AnimationType = paramValEnum.paramValMaxMin
         ShowTime = False
 

@@ -1619,7 +1619,13 @@ Friend Class GraphListUC
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Auxiliary graph formatting: the format menu of the graph shown for its whole graph area (back
+    ''' colour and fonts), as its toolbar opens the menus of its title and axes.
+    ''' </summary>
     Friend Sub menuGraphFormat()
+        FORMGraph.SetupFormatMenu(GraphForm.GraphAreaEnum.Graph, False)
+        FORMGraph.cmGraphObject.ShowContextMenu(FORMGraph.GRA_Data, New Point(CInt(FORMGraph.GRA_Data.Width / 3), CInt(FORMGraph.GRA_Data.Height / 3)))
     End Sub
 
     Friend Sub menuFormatEasy()
@@ -1851,6 +1857,12 @@ Friend Class GraphListUC
 
     Public Sub LoadGraphData(ByVal AutoRun As Boolean, ByVal NewTab As Boolean)
         'NewTab true to add new graph to new tab
+        ' With no graph item chosen in the list there is no set to load: Select Graph Data (AutoRun
+        ' False) shows the parameters of the graph shown.
+        If lst_Current.SelectedNode Is Nothing OrElse lst_Current.SelectedNode.Level <> 1 Then
+            If Not AutoRun Then ShowGraphParameters()
+            Exit Sub
+        End If
         If NewTab Then
             Dim tmp As DevExpress.XtraBars.Docking2010.Views.BaseDocument
 
@@ -1925,15 +1937,25 @@ Friend Class GraphListUC
 
         FORMGraphData.AutoRun = AutoRun
 
-        ' With AutoRun False only the data graph set is assigned. Nothing is loaded or drawn.
+        ' With AutoRun False the item's parameters are loaded into the graph parameters panel and
+        ' shown there, for the user to change and apply; nothing is drawn.
         If AutoRun Then
             FORMGraphData.GraphParamsLoad(FORMGraphData.DataGraphSet.GetProperties)
             FORMGraphData.ShowGraph(tmpNode.Text)
 
 
             FORMGraphFormatting.reInit()
+        Else
+            FORMGraphData.GraphParamsLoad(FORMGraphData.DataGraphSet.GetProperties)
+            ShowGraphParameters()
         End If
 
+    End Sub
+
+    ''' <summary>The graph parameters panel of the side panel's graph control, brought forward.</summary>
+    Private Sub ShowGraphParameters()
+        FORMMDIControls.tabTop.SelectedTabPage = FORMMDIControls.tbGraphList
+        FORMMDIControls.MdiControlsGraph1.ShowFormatting(False)
     End Sub
 
     Friend Sub menuShowHideData()

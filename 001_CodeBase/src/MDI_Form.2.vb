@@ -139,6 +139,7 @@ Partial Public Class MDI_Form
     ''' </summary>
     Public Sub MNU_FileExportInput()
         Dim TempForm As New ExcelForm
+        TempForm.SetInitialInfo()
         TempForm.ShowDialog(Me)
     End Sub
 
@@ -231,11 +232,13 @@ Partial Public Class MDI_Form
     End Sub
 
     ''' <summary>
-    ''' Copies from the active window: the workspace objects, or the graph.
+    ''' Copies from the active window: the workspace objects, the graph, or the output table in focus.
     ''' </summary>
     Public Sub MNU_EditCopy()
         If PrimaryWindowActive = PrimaryWindowEnum.GRAPH_RESULTS_WINDOW Then
             MNU_EditCopyGraphics()
+        ElseIf PrimaryWindowActive = PrimaryWindowEnum.OUTPUT_WINDOW Then
+            CopyGridToClipboard(FORMOutput.ActiveTable())
         Else
             WorkspaceCopy()
         End If
@@ -767,9 +770,10 @@ Partial Public Class MDI_Form
 #Region "Arrange"
 
     ''' <summary>
-    ''' Sorting of the output tables: the output window of this version has no sort routine.
+    ''' Sort Table By: the output table in focus, by its selected column.
     ''' </summary>
     Public Sub MNU_ArrangeSort()
+        FORMOutput.SortTable()
     End Sub
 
     ''' <summary>

@@ -62,7 +62,7 @@ Partial Class MDI_Form
         Me.tb_gr_GFWTransientPipeLink = New C1.Win.C1Command.C1CommandLink()
         Me.tb_gr_AddNewGroup = New C1.Win.C1Command.C1Command()
         Me.tb_gr_NewGroup = New C1.Win.C1Command.C1Command()
-        Me.tb_gr_MovetoGroup = New C1.Win.C1Command.C1Command()
+        Me.tb_gr_MovetoGroup = New C1.Win.C1Command.C1CommandMenu()
         Me.tb_gr_FolderCloseItems = New C1.Win.C1Command.C1Command()
         Me.tb_gr_FolderLoad = New C1.Win.C1Command.C1Command()
         Me.tb_gr_FolderLoadMenu = New C1.Win.C1Command.C1Command()
@@ -251,7 +251,7 @@ Partial Class MDI_Form
     Friend WithEvents tb_gr_GFWTransientPipeLink As C1.Win.C1Command.C1CommandLink
     Friend WithEvents tb_gr_AddNewGroup As C1.Win.C1Command.C1Command
     Friend WithEvents tb_gr_NewGroup As C1.Win.C1Command.C1Command
-    Friend WithEvents tb_gr_MovetoGroup As C1.Win.C1Command.C1Command
+    Friend WithEvents tb_gr_MovetoGroup As C1.Win.C1Command.C1CommandMenu
     Friend WithEvents tb_gr_FolderCloseItems As C1.Win.C1Command.C1Command
     Friend WithEvents tb_gr_FolderLoad As C1.Win.C1Command.C1Command
     Friend WithEvents tb_gr_FolderLoadMenu As C1.Win.C1Command.C1Command

@@ -76,7 +76,7 @@ Partial Friend Class OutputForm
 				
 				Dim NewChangeForm As New UnitChangeForm
 				With NewChangeForm
-					.ObjType = COMPDATA.objtypesEnum.objtypePipe
+					.ObjType = COMPDATA.objtypesEnum.objtypeJct
 					.UsesUnits = JctOutputParams(MatchRNum).UsesUnits
 					.OutputParameter = MatchRNum
 					.DisplayOrderIndex = GetDisplayIndexFromColumn(OutputData.NumJctParamsUsed, OutputData.DisplayOrderJct, GridCol)

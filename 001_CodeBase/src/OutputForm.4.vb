@@ -130,7 +130,7 @@ Partial Friend Class OutputForm
 
 	End Sub
 	Public Sub SetupPrintFormatting()
-		PrintFormat.Setup(Me.TAB_GeneralOutput, Me.TAB_PipeOutput, Me.TAB_JunctionOutput, Nothing, False)
+		PrintFormat.Setup(Me.TAB_GeneralOutput, Me.TAB_PipeOutput, Me.TAB_JunctionOutput, Nothing, True)
 	End Sub
 	Public Sub SetDefaultOutputGridProperties(ByVal LocalGrid As C1FlexGridClassic)
 		With LocalGrid

@@ -524,7 +524,8 @@ Partial Module SolveMod
     End Function
 
     ''' <summary>
-    ''' Text of the text-only pipe parameter ParamID (name, size, connecting junctions, status)
+    ''' Text of the text-only pipe parameter ParamID (name, material, size, type, connecting
+    ''' junctions, status, roughness type, heat transfer model, fluid)
     ''' into Values(PipeIndex), for every pipe when PipeIndex is 0. Image is the visual report
     ''' image or graph line asking (the steady solution's text is the same for all) and TimeStep
     ''' the transient step (-1 for the steady solution).
@@ -543,6 +544,18 @@ Partial Module SolveMod
                         Values(p) = ToSTR(.UpstreamJctLabel) & " - " & ToSTR(.DownstreamJctLabel)
                     Case PipeOutputParameters.OUT_PIPE_STATUS
                         Values(p) = If(p <= PipeResults.GetUpperBound(0) AndAlso PipeResults(p).Closed, "Closed", "Open")
+                    Case PipeOutputParameters.OUT_PIPE_MAT
+                        Values(p) = .Material
+                    Case PipeOutputParameters.OUT_PIPE_SCH
+                        Values(p) = .MaterialType
+                    Case PipeOutputParameters.OUT_PIPE_EPS
+                        Values(p) = PIPEMod.GetRoughText(.RoughnessType)
+                    Case PipeOutputParameters.OUT_PIPE_HTMODEL
+                        ' The model numbers of the pipe window's list.
+                        Values(p) = CStr(Choose(.HeatTransferModel + 1, "Adiabatic", "Isothermal", "Convective Heat Transfer", "Constant Heat Flux", "Constant Heat Rate", "Convective Heat Transfer and Heat Flux"))
+                    Case PipeOutputParameters.OUT_PIPE_FLUID
+                        ' A pipe of its own fluid names it; the others carry the system's.
+                        Values(p) = If(Len(Trim(.FluidName)) > 0 Or SystemData.NumberOfProjectFluids = 0, .FluidName, SystemData.ProjectFluid(1).FluidName)
                     Case Else
                         Values(p) = .NumberAndName(True)
                 End Select

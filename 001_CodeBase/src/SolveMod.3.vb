@@ -61,7 +61,8 @@ Partial Module SolveMod
 
         Call SortOutputByTag()
         Call FillOutputTable(FORMOutput.GRD_PipeOutput, True)
-        Call FillOutputTable(FORMOutput.GRD_JunctionLoss, False)
+        FORMOutput.SetUpJunctionTables()
+        Call FillOutputTable(FORMOutput.GRDLST_JunctionOutput(0), False)
         ' ClearFormOutputCtrls hid the panels and took out the tab pages; the tables are shown again.
         With FORMOutput
             .ShowLabelDirections(False)
@@ -74,7 +75,17 @@ Partial Module SolveMod
             Call GeneralSolutionControlInfo(.LST_GeneralOutput)
             Call GeneralFluidInfo_Arrow(.LST_GeneralOutput)
             Call GeneralSystemInfo(.LST_GeneralOutput)
-            .GRD_JunctionLoss.Parent = .TAB_All_Junctions : .GRD_JunctionLoss.Dock = DockStyle.Fill : .GRD_JunctionLoss.Visible = True
+            ' The junction tables: every junction on the All Junctions page (tag 0), and the junctions of
+            ' each type in the model on a page of their own, tagged with the type, as the unit change and
+            ' the column drag find them.
+            .TAB_All_Junctions.Tag = "0"
+            .GRDLST_JunctionOutput(0).Parent = .TAB_All_Junctions : .GRDLST_JunctionOutput(0).Dock = DockStyle.Fill : .GRDLST_JunctionOutput(0).Visible = True
+            For JctType As Integer = 1 To .GRDLST_JunctionOutput.Count - 1
+                If Not JctOutputOrder.Skip(1).Any(Function(j) JctObj(j).JctType = JctType) Then Continue For
+                Call FillOutputTable(.GRDLST_JunctionOutput(JctType), False, JctType)
+                ShowOnOwnPage(.TAB_JunctionOutput, .GRDLST_JunctionOutput(JctType), "TAB_Junctions" & JctType, JunctionTypeText(JctType))
+                .GRDLST_JunctionOutput(JctType).Parent.Tag = CStr(JctType)
+            Next JctType
             ' With automatic sizing in use, the pipes' design requirements (with a critical warning for
             ' each one violated, and a caution for each discrete size at the end of its range) and the
             ' sized pipes get pages of their own beside the pipe table.
@@ -97,10 +108,11 @@ Partial Module SolveMod
         INPUTMOD.SetPipeGridToTab(3)
     End Sub
 
-    Private Sub FillOutputTable(ByVal Grid As RENVEVIAGrid, ByVal IsPipe As Boolean)
+    Private Sub FillOutputTable(ByVal Grid As RENVEVIAGrid, ByVal IsPipe As Boolean, Optional ByVal JctType As Integer = 0)
         Dim Order() As OutputDisplayStruct
         Dim Params() As COutputParam
         Dim NumCols, c, r, Idx, NumObjs As Integer
+        Dim Objs() As Integer
         Dim Values() As Double
         Dim Units As String
 
@@ -108,12 +120,14 @@ Partial Module SolveMod
         If IsPipe Then
             Order = OutputData.DisplayOrderPipe
             Params = PipeOutputParams
-            NumObjs = PipeOutputOrder.GetUpperBound(0)
+            Objs = PipeOutputOrder
         Else
             Order = OutputData.DisplayOrderJct
             Params = JctOutputParams
-            NumObjs = JctOutputOrder.GetUpperBound(0)
+            ' A junction type (above 0) keeps the junctions of that type.
+            Objs = (New Integer() {0}).Concat(JctOutputOrder.Skip(1).Where(Function(j) JctType = 0 OrElse JctObj(j).JctType = JctType)).ToArray()
         End If
+        NumObjs = Objs.GetUpperBound(0)
         ' The display orders are 1-based: entry 0 holds no parameter.
         NumCols = If(IsPipe, OutputData.NumPipeParamsUsed, OutputData.NumJctParamsUsed)
         If Order Is Nothing Then NumCols = 0 Else NumCols = Math.Min(NumCols, Order.GetUpperBound(0))
@@ -125,7 +139,7 @@ Partial Module SolveMod
             .FixedCols = 1
             .set_TextMatrix(0, 0, If(IsPipe, "Pipe", "Jct"))
             For r = 1 To NumObjs
-                If IsPipe Then Idx = PipeOutputOrder(r) Else Idx = JctOutputOrder(r)
+                Idx = Objs(r)
                 If IsPipe Then
                     .set_TextMatrix(r, 0, ToSTR(PipeObj(Idx).Number))
                 Else
@@ -134,6 +148,8 @@ Partial Module SolveMod
                 .set_RowData(r, Idx)
             Next r
             For c = 1 To NumCols
+                ' The column of each parameter, by which a column's header finds its parameter.
+                Order(c).GridColumn = c
                 Units = Order(c).OutputDisplayUnits
                 If Units = "None" Then Units = ""
                 Dim ParamID As Integer = Order(c).ParamID
@@ -150,7 +166,7 @@ Partial Module SolveMod
                     Dim Texts() As String = Nothing
                     If IsPipe Then GetPipeInputVars(Texts, ParamID) Else GetJctInputVars(Texts, ParamID)
                     For r = 1 To NumObjs
-                        If IsPipe Then Idx = PipeOutputOrder(r) Else Idx = JctOutputOrder(r)
+                        Idx = Objs(r)
                         If Texts IsNot Nothing AndAlso Idx <= Texts.GetUpperBound(0) Then .set_TextMatrix(r, c, Texts(Idx))
                     Next r
                     Continue For
@@ -162,7 +178,7 @@ Partial Module SolveMod
                     GetJctOutputVars(Values, ParamID, Units, -1, True, -1, False, 3)
                 End If
                 For r = 1 To NumObjs
-                    If IsPipe Then Idx = PipeOutputOrder(r) Else Idx = JctOutputOrder(r)
+                    Idx = Objs(r)
                     .set_TextMatrix(r, c, FormatNumber(Values(Idx), OutputData.Digits, TriState.True, TriState.False, TriState.False))
                 Next r
             Next c
@@ -249,6 +265,18 @@ Partial Module SolveMod
         ReDim Preserve JctOutputOrder(n)
         ReDim Preserve Keys(n)
         If n > 1 Then Array.Sort(Keys, JctOutputOrder, 1, n)
+    End Sub
+
+    ''' <summary>
+    ''' After the pipe or junction output table (ObjType objtypePipe or objtypeJct) was sorted, its
+    ''' row x shows what row Order(x) showed: PipeOutputOrder or JctOutputOrder follow it.
+    ''' </summary>
+    Public Sub ReOrderMSOutputObj(ByVal ObjType As objtypesEnum, ByVal Order() As Integer)
+        If ObjType = objtypesEnum.objtypePipe Then
+            PipeOutputOrder = (New Integer() {0}).Concat(Order.Skip(1).Take(PipeOutputOrder.GetUpperBound(0)).Select(Function(r) PipeOutputOrder(r))).ToArray()
+        ElseIf ObjType = objtypesEnum.objtypeJct Then
+            JctOutputOrder = (New Integer() {0}).Concat(Order.Skip(1).Take(JctOutputOrder.GetUpperBound(0)).Select(Function(r) JctOutputOrder(r))).ToArray()
+        End If
     End Sub
 
     ''' <summary>1 when JctIndex is at the upstream end of the pipe, 2 when at the downstream end, 0 otherwise.</summary>

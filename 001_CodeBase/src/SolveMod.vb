@@ -248,7 +248,7 @@ Module SolveMod
 
         Select Case SolverError
             Case SolverErrorEnum.NO_ERRORS
-                OutputData.IsThereOutput = 1
+                OutputData.IsThereOutput = True
                 IsCurrentScenarioOutputDisplayed = True
                 'the scenario keeps the results (junction and pipe ArchiveOutput); graph re-runs do not replace them
                 If RunType = runsolverEnum.runsolverNormal Or RunType = runsolverEnum.runsolverBatch Then

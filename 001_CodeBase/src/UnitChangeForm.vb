@@ -125,15 +125,15 @@ End Sub
 		Next x
 
 		For nRowData = 1 To NumberOfPipes
-			' RowData of grid 0 holds the junction index for that row, which picks the typed grid
-			' below.
+			' RowData of grid 0 holds the junction index for that row, which picks its value (the results are
+			' by index) and the typed grid below.
 			nColIndex = FORMOutput.GRDLST_JunctionOutput(0).RowData(nRowData)
 			' Values above the flag threshold are real results and are formatted against the
 			' column's range; values at or below it are flags shown as their text.
-			If OutputsToGet(nRowData) > GetSpecialOutputFlags(0, True) Then
-				sItemString = FormattedNumber(OutputsToGet(nRowData), mnOutputMin, mnOutputMax, COMPDATA.OutputData.Digits)
+			If OutputsToGet(nColIndex) > GetSpecialOutputFlags(0, True) Then
+				sItemString = FormattedNumber(OutputsToGet(nColIndex), mnOutputMin, mnOutputMax, COMPDATA.OutputData.Digits)
 			Else
-				sItemString = GetSpecialOutputText(OutputsToGet(nRowData))
+				sItemString = GetSpecialOutputText(OutputsToGet(nColIndex))
 			End If
 
 			' Grid 0 receives every row in order; advancing its cursor keeps it in step with
@@ -250,12 +250,12 @@ End Sub
 				' rejects a negative count.
 				If i = 89 Then
 					sTempFormatStr = "0." & New String("0"c, COMPDATA.OutputData.Digits - 1) & "E+00"
-					sItemString = Format(OutputsToGet(nRowData), sTempFormatStr)
+					sItemString = Format(OutputsToGet(.RowData(nRowData)), sTempFormatStr)
 				Else
-					If OutputsToGet(nRowData) > GetSpecialOutputFlags(0, True) Then
-						sItemString = FormattedNumber(OutputsToGet(nRowData), mnOutputMin, mnOutputMax, COMPDATA.OutputData.Digits)
+					If OutputsToGet(.RowData(nRowData)) > GetSpecialOutputFlags(0, True) Then
+						sItemString = FormattedNumber(OutputsToGet(.RowData(nRowData)), mnOutputMin, mnOutputMax, COMPDATA.OutputData.Digits)
 					Else
-						sItemString = GetSpecialOutputText(OutputsToGet(nRowData))
+						sItemString = GetSpecialOutputText(OutputsToGet(.RowData(nRowData)))
 					End If
 				End If
 				.TextMatrix(nRowData, nLastDisplayCol) = sItemString

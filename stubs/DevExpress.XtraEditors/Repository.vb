@@ -224,10 +224,33 @@ Namespace DevExpress.XtraEditors.Repository
         End Function
 
         Friend Overrides Function CreateEditor() As Control
-            Dim c As New ComboBox With {.DropDownStyle = ComboBoxStyle.DropDownList, .DisplayMember = DisplayMember, .ValueMember = ValueMember}
+            Dim c As New LookUpComboBox With {.DropDownStyle = ComboBoxStyle.DropDownList, .DisplayMember = DisplayMember, .ValueMember = ValueMember}
             If DataSource IsNot Nothing Then c.DataSource = DataSource
             Return c
         End Function
+    End Class
+
+    ' The in-place editor of a lookup: its EditValue is the ValueMember of the row chosen, as the
+    ' cell holds it; a value given before the list is bound is chosen once it is.
+    Friend Class LookUpComboBox
+        Inherits ComboBox
+
+        Private mValue As Object
+
+        Public Property EditValue As Object
+            Get
+                Return If(SelectedValue, mValue)
+            End Get
+            Set(value As Object)
+                mValue = value
+                If value IsNot Nothing AndAlso DataManager IsNot Nothing Then SelectedValue = value
+            End Set
+        End Property
+
+        Protected Overrides Sub OnBindingContextChanged(e As EventArgs)
+            MyBase.OnBindingContextChanged(e)
+            If mValue IsNot Nothing AndAlso DataManager IsNot Nothing Then SelectedValue = mValue
+        End Sub
     End Class
 
     Public Class CheckEditImageOptions

@@ -74,4 +74,207 @@ Public Class GraphOutputTests
         Assert.Equal(1000.0, Points.Last().NumericalArgument, 1)
     End Sub
 
+    ''' <summary>
+    ''' Three assigned pressures (16, 15 and 14.7 psia, 68 deg. F) around a branch, joined by three
+    ''' pipes of 0.1 ft inside diameter (1000 ft in, 1000 ft and 700 ft out), with air; then a run.
+    ''' By hand (isothermal flow, smooth pipes, viscosity 1.2E-5 lbm/ft-s): the branch at 15.09 psia,
+    ''' 0.0119 lbm/s in pipe 1, 0.0031 and 0.0088 lbm/s in pipes 2 and 3.
+    ''' </summary>
+    Private Shared Sub RunBranchModel()
+        Dim Api As New AFTAPI.AFTAPIService
+        Assert.Equal("", Api.AFTAPIAddJctByCoords(JunctionTypeEnum.PRESSURE_KNOWN, 1, 100, 100))
+        Assert.Equal("", Api.AFTAPIAddJctByCoords(JunctionTypeEnum.BRANCH, 2, 300, 100))
+        Assert.Equal("", Api.AFTAPIAddJctByCoords(JunctionTypeEnum.PRESSURE_KNOWN, 3, 500, 100))
+        Assert.Equal("", Api.AFTAPIAddJctByCoords(JunctionTypeEnum.PRESSURE_KNOWN, 4, 300, 300))
+        Assert.Equal("", Api.AFTAPIAddPipe(1, 1, 2))
+        Assert.Equal("", Api.AFTAPIAddPipe(2, 2, 3))
+        Assert.Equal("", Api.AFTAPIAddPipe(3, 2, 4))
+        AutoConnectAll(False)
+        For Each Jct As Object() In {New Object() {1, 16.0!}, New Object() {3, 15.0!}, New Object() {4, 14.7!}}
+            With JctObj(JctIndexFromTag(CInt(Jct(0))))
+                .JPresKnown.Pressure = CSng(Jct(1))
+                .JPresKnown.PressureUnits = "psia"
+                .JPresKnown.Temperature = 68
+                .JPresKnown.TemperatureUnits = "deg. F"
+                .IsJctDefined(False, False)
+            End With
+        Next
+        JctObj(JctIndexFromTag(2)).IsJctDefined(False, False)
+        For Each P As Object() In {New Object() {1, 1000.0!}, New Object() {2, 1000.0!}, New Object() {3, 700.0!}}
+            With PipeObj(PipeIndexFromTag(CInt(P(0))))
+                .LengthUnits = "feet"
+                .AddLengthSegment(CSng(P(1)))
+                .IDUnits = "feet"
+                .ID = 0.1
+                .IsPipeDefined(True)
+            End With
+        Next
+        ReDim SystemData.ProjectFluid(1)
+        SystemData.ProjectFluid(1) = New CFluid
+        SystemData.ProjectFluid(1).FluidName = "air"
+        SystemData.NumberOfProjectFluids = 1
+        SetModelStatus(False, True, False)
+        FORMMDI.MNU_AnalysisRun()
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(PipeResults(1).Mdot, 0.0119 * 0.98, 0.0119 * 1.02)
+    End Sub
+
+    ' A press and release of the left button on a cell of the grid, as the mouse gives them.
+    Private Shared Sub ClickCell(ByVal Grid As Control, ByVal Row As Integer, ByVal Col As Integer)
+        Dim Flags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        Dim Cell As Drawing.Rectangle = CType(GetType(C1.Win.C1FlexGrid.C1FlexGridBase).GetMethod("CellRect", Flags).Invoke(Grid, {Row, Col}), Drawing.Rectangle)
+        Dim Mouse As New MouseEventArgs(MouseButtons.Left, 1, Cell.X + 3, Cell.Y + 3, 0)
+        For Each Handler As String In {"OnMouseMove", "OnMouseDown", "OnMouseUp"}
+            Grid.GetType().GetMethod(Handler, Flags).Invoke(Grid, {Mouse})
+        Next
+    End Sub
+
+    Private Shared Function ColumnOf(ByVal Grid As RENVEVIAGrid, ByVal Header As String) As Integer
+        Return Enumerable.Range(1, Grid.Cols - 1).First(Function(c) Grid.TextMatrix(0, c).Replace(vbCrLf, " ").StartsWith(Header))
+    End Function
+
+    ' Pipe 1: 0.01194 lbm/s x 3600 = 42.98 lbm/hr. Junction 1 at 16 psia x 6.8948 = 110.3 kPa.
+    <Fact>
+    Public Sub DoubleClickOnAnOutputColumnHeaderChangesItsUnits()
+        RunBranchModel()
+        FORMMDI.SetActiveForm(FORMOutput)
+        For Each Table As Object() In {New Object() {FORMOutput.GRD_PipeOutput, "Mass Flow Rate", "lbm/hr"}, New Object() {FORMOutput.GRDLST_JunctionOutput(0), "P Stag. In", "kPa"}}
+            Dim Grid As RENVEVIAGrid = CType(Table(0), RENVEVIAGrid)
+            Dim Col As Integer = ColumnOf(Grid, CStr(Table(1)))
+            Dialogs.Answer(Of UnitChangeForm)(Sub(frm)
+                                                  frm.LST_Units.SelectedIndex = frm.LST_Units.Items.Cast(Of Object).ToList().FindIndex(Function(u) u.ToString() = CStr(Table(2)))
+                                                  frm.BTN_OK.PerformClick()
+                                              End Sub)
+            ClickCell(Grid, 0, Col)
+            Grid.GetType().GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Grid, {EventArgs.Empty})
+            Assert.EndsWith("(" & CStr(Table(2)) & ")", Grid.TextMatrix(0, Col))
+        Next
+        Assert.Empty(Dialogs.Messages)
+        Assert.InRange(CDbl(FORMOutput.GRD_PipeOutput.TextMatrix(1, ColumnOf(FORMOutput.GRD_PipeOutput, "Mass Flow Rate"))), PipeResults(1).Mdot * 3600 - 0.01, PipeResults(1).Mdot * 3600 + 0.01)
+        Assert.Equal(110.3, CDbl(FORMOutput.GRDLST_JunctionOutput(0).TextMatrix(1, ColumnOf(FORMOutput.GRDLST_JunctionOutput(0), "P Stag. In"))), 1)
+    End Sub
+
+    ' Static pressure in: junction 4 (14.70 psia) < 3 (15.00) < 2 (15.08) < 1 (16.00); sorted
+    ' again, the other way.
+    <Fact>
+    Public Sub SortTableByOrdersTheJunctionTableByTheSelectedColumn()
+        RunBranchModel()
+        FORMMDI.SetActiveForm(FORMOutput)
+        Dim Grid As RENVEVIAGrid = FORMOutput.GRDLST_JunctionOutput(0)
+        ClickCell(Grid, 1, ColumnOf(Grid, "P Static In"))
+        Dim Numbers = Function() String.Join(",", Enumerable.Range(1, Grid.Rows - 1).Select(Function(r) Grid.TextMatrix(r, 0)))
+        FORMMenus.tb_Output_SortOutput.PerformClick()
+        Assert.Equal("4,3,2,1", Numbers())
+        Assert.Equal({0, 4, 3, 2, 1}, JctOutputOrder)
+        FORMMenus.tb_Output_SortOutput.PerformClick()
+        Assert.Equal("1,2,3,4", Numbers())
+    End Sub
+
+    <Fact>
+    Public Sub CopyWithTheOutputWindowActiveCopiesTheTableInFocus()
+        RunBranchModel()
+        FORMMDI.SetActiveForm(FORMOutput)
+        ClickCell(FORMOutput.GRDLST_JunctionOutput(0), 1, 1)
+        Clipboard.Clear()
+        FORMMDI.MNU_EditCopy()
+        Dim Lines As String() = Clipboard.GetText().TrimEnd().Split(CChar(vbLf)).Select(Function(l) l.TrimEnd(CChar(vbCr))).ToArray()
+        ' A heading line and the four junctions, junction 1 at 16 psia.
+        Assert.Equal(5, Lines.Length)
+        Assert.StartsWith("Jct" & vbTab, Lines(0))
+        Assert.Contains("16.0000", Lines(1).Split(CChar(vbTab)))
+    End Sub
+
+    <Fact>
+    Public Sub SaveOutputAsWithTheDefaultSectionsWritesTheTables()
+        RunBranchModel()
+        FORMMDI.SetActiveForm(FORMOutput)
+        Dim OutFile As String = TempFile("Branch.dat")
+        Dialogs.AnswerFile(OutFile)
+        FORMMDI.MNU_FileSaveOutputToFileAs()
+        Dim Text As String = IO.File.ReadAllText(OutFile)
+        For Each Section As String In {"*** General", "*** Pipe Output Table", "*** All Junction Table", "*** Branch Table", "*** Assigned Pressure Table"}
+            Assert.Contains(Section, Text)
+        Next
+        ' Pipe 3 leaves the branch (15.08 psia) for the 14.7 psia outlet.
+        Assert.Contains(IO.File.ReadAllLines(OutFile), Function(l) l.TrimStart().StartsWith("3 ") AndAlso l.Contains("14.7000"))
+    End Sub
+
+    ' Mass flow along pipes 1 and 2: 0.0119 lbm/s over the first 1000 ft, 0.0031 lbm/s over the next.
+    <Fact>
+    Public Sub GraphSetMadeSelectedAndAppliedAfterTheStart()
+        RunBranchModel()
+        FORMMDI.SetActiveForm(FormGraphTabber)
+        Dialogs.Answer(Of NameForm)(Sub(frm)
+                                        frm.TXT_Name.Text = "Flow"
+                                        frm.DialogResult = DialogResult.OK
+                                    End Sub)
+        FORMMenus.tb_gr_Create.PerformClick()
+        With FORMMDI.GraphList.lst_Current
+            .SelectedNode = .Nodes(0).Nodes(0)
+            Assert.Equal("Flow", .SelectedNode.Text)
+        End With
+        FORMMenus.tb_GR_SelectGraphData.PerformClick()
+        Assert.Equal("Parameters", FORMMDIControls.MdiControlsGraph1.gp1.Text)
+        With FORMGraphData
+            .tab_Specs.SelectedTabPage = .tab_Profile
+            .chklst_ProfilePipes.SetItemChecked(0, True)
+            .chklst_ProfilePipes.SetItemChecked(1, True)
+            ' Mass Flow Rate picked in the parameter cell of the first graph.
+            Dim Tree As DevExpress.XtraTreeList.TreeList = .tvw_ProfileParameters.tvw_Params
+            Tree.FocusedNode = Tree.Nodes(0)
+            GetType(DevExpress.XtraTreeList.TreeList).GetMethod("ShowEditorAt", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Tree, {Tree.Nodes(0), .tvw_ProfileParameters.clParameter})
+            Dim Editor As ComboBox = CType(Tree.ActiveEditor, ComboBox)
+            Editor.SelectedIndex = Editor.Items.Cast(Of Object).ToList().FindIndex(Function(i) Editor.GetItemText(i) = "Mass Flow Rate")
+            Tree.CloseEditor()
+            Assert.Equal("lbm/sec", Tree.Nodes(0).GetValue(.tvw_ProfileParameters.clUnitsDisp))
+            .btn_Apply.PerformClick()
+        End With
+        Dim Points As New List(Of DevExpress.XtraCharts.SeriesPoint)(FORMGraph.GRA_Data.Series(0).Points.Cast(Of DevExpress.XtraCharts.SeriesPoint)())
+        Assert.Equal(PipeResults(1).Mdot, Points.First().Values(0), 5)
+        Assert.Equal(PipeResults(2).Mdot, Points.Last().Values(0), 5)
+        FORMMenus.tb_gr_Load.PerformClick()
+        Assert.Empty(Dialogs.Messages)
+    End Sub
+
+    ' Three pipes of 0.1 ft: 1000 + 1000 + 700 = 2700 ft, two of 1000 ft and one of 700 ft.
+    <Fact>
+    Public Sub BillOfMaterialsTotalsThePipesAndJunctions()
+        RunBranchModel()
+        Dim Lines As New List(Of String)
+        Dialogs.Answer(Of BillForm)(Sub(frm)
+                                        Lines.AddRange(frm.LST_Data.Items.Cast(Of Object).Select(Function(i) i.ToString()))
+                                        frm.BTN_Cancel.PerformClick()
+                                    End Sub)
+        FORMMDI.MNU_FileBill()
+        Assert.Contains("Number of Pipe Segments= 3", Lines)
+        Assert.Contains("Total Length of Pipe= 2700 feet", Lines)
+        Assert.Contains(vbTab & "1000 feet" & vbTab & "2", Lines)
+        Assert.Contains(vbTab & "700 feet" & vbTab & "1", Lines)
+        Assert.Equal("Total= 1", Lines(Lines.IndexOf("Branches") + 1))
+    End Sub
+
+    ' Pipe 1's mass flow, 0.0119 lbm/s, into A1 of Sheet1 and its units into B1.
+    <Fact>
+    Public Sub ExcelLinkExportWritesTheLinkedValues()
+        RunBranchModel()
+        Dim Book As String = TempFile("Link.xlsx")
+        Dialogs.Answer(Of ExcelForm)(Sub(frm)
+                                         frm.tb_Ex_NewLink.PerformClick()
+                                         ' The new link's parameter, picked from its list.
+                                         frm.GRD_ExportObjs.StartEditing(1, 4)
+                                         frm.CMB_ComponentEditor.SelectedIndex = frm.CMB_ComponentEditor.Items.Cast(Of Object).ToList().FindIndex(Function(i) i.ToString().StartsWith("Mass Flow Rate"))
+                                         GetType(ComboBox).GetMethod("OnDropDownClosed", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm.CMB_ComponentEditor, {EventArgs.Empty})
+                                         Dialogs.AnswerFile(Book)
+                                         frm.tb_ex_Path.PerformClick()
+                                         frm.tb_ex_export.PerformClick()
+                                         frm.Close()
+                                     End Sub)
+        FORMMDI.MNU_FileExportInput()
+        Dim Wb = New Microsoft.Office.Interop.Excel.Application().Workbooks.Open(Book)
+        Dim Sheet As Microsoft.Office.Interop.Excel.Worksheet = Wb.Worksheets("Sheet1")
+        Assert.Equal(PipeResults(1).Mdot, CDbl(Sheet.Range("A1").Value2), 6)
+        Assert.Equal("lbm/sec", CStr(Sheet.Range("B1").Value2))
+        Wb.Close(False)
+    End Sub
+
 End Class
