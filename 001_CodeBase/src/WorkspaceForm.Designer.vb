@@ -1089,6 +1089,7 @@ Partial Class WorkspaceForm
         Me.pnlDiagram.BorderColorShowDarkOnly = True
         Me.pnlDiagram.Caption = ""
         Me.pnlDiagram.Controls.Add(Me.DiagramWS)
+        Me.pnlDiagram.Dock = System.Windows.Forms.DockStyle.Fill
         Me.pnlDiagram.FrameStyle = AFTPanel.FrameStyleEnum.PictureFrame
         Me.pnlDiagram.GradientAngle = 90.0!
         Me.pnlDiagram.GradientButtonHoverDark = System.Drawing.SystemColors.Control
@@ -1215,6 +1216,7 @@ Partial Class WorkspaceForm
         Me.DiagramRenumber.Border3DStyle = System.Windows.Forms.Border3DStyle.Flat
         Me.DiagramRenumber.BorderStyle = System.Windows.Forms.BorderStyle.None
         Me.DiagramRenumber.DocScale = 0.125!
+        Me.DiagramRenumber.Dock = System.Windows.Forms.DockStyle.Fill
         Me.DiagramRenumber.DragsRealtime = True
         Me.DiagramRenumber.Location = New System.Drawing.Point(394, 260)
         Me.DiagramRenumber.Name = "DiagramRenumber"

@@ -31,7 +31,7 @@ Namespace C1.Win.C1Command
         Public Property Name As String = ""
         Public Property UserData As Object
         Public Property ImageIndex As Integer = -1
-        Public Property ShowTextAsToolTip As Boolean
+        Public Property ShowTextAsToolTip As Boolean = True
         Public Property C1ContextMenu As C1ContextMenu
 
         Public Event Click As ClickEventHandler
@@ -173,15 +173,51 @@ Namespace C1.Win.C1Command
     Public Class C1CommandControl
         Inherits C1Command
 
+        Private _control As Control
+        ' The control's own size, which its item on a bar keeps.
+        Private _size As Size
+
+        ' A control given after the bars were built takes the place of the plain button showing the command.
         Public Property Control As Control
+            Get
+                Return _control
+            End Get
+            Set(ByVal value As Control)
+                If _control Is value Then Return
+                _control = value
+                If value IsNot Nothing Then _size = value.Size
+                For Each it As ToolStripItem In Items.ToArray()
+                    Dim link As C1CommandLink = TryCast(it.Tag, C1CommandLink)
+                    If link IsNot Nothing Then link.Changed()
+                Next
+            End Set
+        End Property
 
         Friend Overrides Function CreateItem(ByVal link As C1CommandLink, ByVal inMenu As Boolean) As ToolStripItem
             If Control Is Nothing Then Return MyBase.CreateItem(link, inMenu)
             If Control.Parent IsNot Nothing Then Control.Parent.Controls.Remove(Control)
-            Dim host As New ToolStripControlHost(Control)
+            Dim host As New ControlHost(Control, _size)
             ' Mono's finalizer would dispose the shown control on its own thread: only Dispose does.
             GC.SuppressFinalize(host)
             Return host
+        End Function
+    End Class
+
+    ' The item of a hosted control: it keeps the control's own size (Mono measures a user control that holds
+    ' a filling child as empty).
+    Friend Class ControlHost
+        Inherits ToolStripControlHost
+
+        Private ReadOnly _size As Size
+
+        Friend Sub New(ByVal c As Control, ByVal size As Size)
+            MyBase.New(c)
+            _size = size
+        End Sub
+
+        Public Overrides Function GetPreferredSize(ByVal constrainingSize As Size) As Size
+            If _size.IsEmpty Then Return MyBase.GetPreferredSize(constrainingSize)
+            Return _size
         End Function
     End Class
 
@@ -359,12 +395,35 @@ Namespace C1.Win.C1Command
             End Get
         End Property
 
-        Private Sub Changed()
+        Friend Sub Changed()
             Dim links As C1CommandLinks = TryCast(LinksOwner, C1CommandLinks)
             If links IsNot Nothing Then links.NotifyChanged()
         End Sub
 
         Friend LinksOwner As Object
+
+        ' A placeholder picture of one colour: its button shows its text in its place (see C1ToolBar.Compact).
+        Private Shared Function IsBlank(ByVal img As Image) As Boolean
+            Dim bmp As Bitmap = TryCast(img, Bitmap)
+            If bmp Is Nothing Then Return False
+            Dim first As Color = bmp.GetPixel(0, 0)
+            For y As Integer = 0 To bmp.Height - 1
+                For x As Integer = 0 To bmp.Width - 1
+                    If bmp.GetPixel(x, y) <> first Then Return False
+                Next
+            Next
+            Return True
+        End Function
+
+        Private Shared Function InCompactBar(ByVal it As ToolStripItem) As Boolean
+            Dim bar As C1ToolBar = TryCast(it.Owner, C1ToolBar)
+            Return bar IsNot Nothing AndAlso bar.Compact
+        End Function
+
+        ' Whether the item shows the command's blank placeholder picture (its bar's renderer frames it).
+        Friend Function ShowsBlankPicture(ByVal it As ToolStripItem) As Boolean
+            Return _command IsNot Nothing AndAlso it.DisplayStyle = ToolStripItemDisplayStyle.Image AndAlso IsBlank(_command.Image)
+        End Function
 
         Friend Sub ApplyTo(ByVal it As ToolStripItem)
             If _command Is Nothing Then Return
@@ -378,7 +437,7 @@ Namespace C1.Win.C1Command
                 Select Case _buttonLook
                     Case ButtonLookFlags.Text : it.DisplayStyle = ToolStripItemDisplayStyle.Text
                     Case ButtonLookFlags.TextAndImage : it.DisplayStyle = ToolStripItemDisplayStyle.ImageAndText
-                    Case Else : it.DisplayStyle = If(_command.Image Is Nothing, ToolStripItemDisplayStyle.Text, ToolStripItemDisplayStyle.Image)
+                    Case Else : it.DisplayStyle = If(_command.Image Is Nothing OrElse (IsBlank(_command.Image) AndAlso Not InCompactBar(it)), ToolStripItemDisplayStyle.Text, ToolStripItemDisplayStyle.Image)
                 End Select
             End If
             Dim mi As ToolStripMenuItem = TryCast(it, ToolStripMenuItem)
