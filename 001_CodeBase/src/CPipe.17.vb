@@ -474,9 +474,11 @@ Partial Friend Class CPipe
             Else
                 FoundTag = 0
             End If
-            ' The junctions' own pipe lists are set by their SetConnectedPipes pass, so only the
-            ' pipe's end tags and indices change here.
             UpdateJctTag(SgnPipeTag, FoundTag, FoundIndex, True)
+            ' The junction at this end, and the one it left, take up the pipe's new end in their
+            ' own pipe lists (a pipe drawn, moved or renumbered).
+            If FoundIndex > 0 Then JctObj(FoundIndex).SetConnectedPipes(FastCheck)
+            If CurIndex > 0 And CurIndex <> FoundIndex And CurIndex <= MaxJctIndex Then JctObj(CurIndex).SetConnectedPipes(FastCheck)
         Next iEnd
     End Function
 

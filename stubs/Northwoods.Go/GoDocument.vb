@@ -213,24 +213,33 @@ Namespace Northwoods.Go
             Next
         End Sub
 
-        ''' <summary>Puts obj just behind dest in the z-order (with dest Nothing: behind everything).</summary>
+        ''' <summary>Puts obj (of this layer or another of the document) just behind dest in the z-order (with dest Nothing: behind everything).</summary>
         Public Sub MoveBefore(dest As GoObject, obj As GoObject)
-            If obj Is Nothing OrElse obj.mLayer IsNot Me Then Return
+            If Not Take(obj) Then Return
             mObjects.Remove(obj)
             Dim i As Integer = If(dest Is Nothing, 0, Math.Max(0, mObjects.IndexOf(dest)))
             mObjects.Insert(i, obj)
             Invalidate()
         End Sub
 
-        ''' <summary>Puts obj just in front of dest in the z-order (with dest Nothing: in front of everything).</summary>
+        ''' <summary>Puts obj (of this layer or another of the document) just in front of dest in the z-order (with dest Nothing: in front of everything).</summary>
         Public Sub MoveAfter(dest As GoObject, obj As GoObject)
-            If obj Is Nothing OrElse obj.mLayer IsNot Me Then Return
+            If Not Take(obj) Then Return
             mObjects.Remove(obj)
             Dim i As Integer = If(dest Is Nothing, mObjects.Count, mObjects.IndexOf(dest) + 1)
             If i < 0 Then i = mObjects.Count
             mObjects.Insert(i, obj)
             Invalidate()
         End Sub
+
+        ' An object of another layer of the same document moves into this one to be placed.
+        Private Function Take(obj As GoObject) As Boolean
+            If obj Is Nothing OrElse obj.mLayer Is Nothing Then Return False
+            If obj.mLayer Is Me Then Return True
+            If mDocument Is Nothing OrElse obj.mLayer.Document IsNot mDocument Then Return False
+            Add(obj)
+            Return True
+        End Function
 
         Private Sub Invalidate()
             If mDocument IsNot Nothing Then mDocument.InvalidateViews()
@@ -510,10 +519,9 @@ Namespace Northwoods.Go
             Return mUndoManager.EndTransaction(True, tname, tname)
         End Function
 
-        ''' <summary>Undoes the changes of the open transaction and drops it.</summary>
+        ''' <summary>Ends the open transaction without recording it for undo; its changes stay.</summary>
         Public Function AbortTransaction() As Boolean
             If mUndoManager Is Nothing Then Return False
-            mUndoManager.RollBackCurrentEdit()
             Return mUndoManager.EndTransaction(False, "", "")
         End Function
 

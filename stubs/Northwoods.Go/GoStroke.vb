@@ -289,14 +289,20 @@ Namespace Northwoods.Go
             Return mLinks.Contains(AbstractLink(link))
         End Function
 
+        ''' <summary>A link that ends at this port (its ToPort): it follows the port when the port moves.</summary>
         Public Sub AddSourceLink(link As GoObject)
             Dim a As GoObject = AbstractLink(link)
             If Not mLinks.Contains(a) Then mLinks.Add(a)
+            Dim rl As GoLink = RealLinkOf(a)
+            If rl IsNot Nothing AndAlso rl.ToPort IsNot Me Then rl.ToPort = Me
         End Sub
 
+        ''' <summary>A link that starts at this port (its FromPort): it follows the port when the port moves.</summary>
         Public Sub AddDestinationLink(link As GoObject)
             Dim a As GoObject = AbstractLink(link)
             If Not mLinks.Contains(a) Then mLinks.Add(a)
+            Dim rl As GoLink = RealLinkOf(a)
+            If rl IsNot Nothing AndAlso rl.FromPort IsNot Me Then rl.FromPort = Me
         End Sub
 
         Public Sub RemoveLink(link As GoObject)

@@ -241,15 +241,17 @@ Namespace Northwoods.Go
             If Math.Abs(a.X - b.X) < SystemInformation.DragSize.Width AndAlso Math.Abs(a.Y - b.Y) < SystemInformation.DragSize.Height Then Return
             If FirstInput.Buttons <> MouseButtons.Left Then Return
             mDown = False
+            ' A drag on a view that allows no selecting neither moves nor selects: the program draws with it itself.
+            If Not View.AllowSelect Then Return
             Dim obj As GoObject = View.PickObject(True, False, FirstInput.DocPoint, True)
             Dim next1 As GoTool = Nothing
             If obj IsNot Nothing Then
-                If View.AllowSelect AndAlso Not View.Selection.Contains(obj) Then
+                If Not View.Selection.Contains(obj) Then
                     If FirstInput.Control OrElse FirstInput.Shift Then View.Selection.Add(obj) Else View.Selection.Select(obj)
                 End If
                 Dim d As GoObject = View.DraggedObject(obj)
                 If View.AllowMove AndAlso d IsNot Nothing AndAlso d.Movable AndAlso View.Selection.Contains(obj) Then next1 = New GoToolDragging(View)
-            ElseIf View.AllowSelect Then
+            Else
                 next1 = New GoToolRubberBanding(View)
             End If
             If next1 Is Nothing Then Return

@@ -128,20 +128,6 @@ Namespace Northwoods.Go
             Return cedit
         End Function
 
-        Friend Sub RollBackCurrentEdit()
-            If mCurrent Is Nothing Then Return
-            mBusy = True
-            Try
-                Dim list As IList(Of IGoUndoableEdit) = mCurrent.AllEdits
-                For i As Integer = list.Count - 1 To 0 Step -1
-                    list(i).Undo()
-                Next
-                list.Clear()
-            Finally
-                mBusy = False
-            End Try
-        End Sub
-
         Public Overridable Function SkipEvent(evt As GoChangedEventArgs) As Boolean
             Return mBusy OrElse evt.GoObject Is Nothing OrElse evt.GoObject.SkipsUndoManager
         End Function
@@ -218,9 +204,8 @@ Namespace Northwoods.Go
             mLevel = 0
         End Sub
 
-        ''' <summary>Undoes and drops the open transaction.</summary>
+        ''' <summary>Ends the open transaction without recording it for undo; its changes stay.</summary>
         Public Sub AbortTransaction()
-            RollBackCurrentEdit()
             EndTransaction(False, "", "")
         End Sub
     End Class

@@ -709,10 +709,11 @@ Namespace Northwoods.Go
             mTool.DoMouseMove()
         End Sub
 
+        ' The tool ends its gesture (the move committed, the band's selection made) before the view's MouseUp is raised.
         Protected Overrides Sub OnMouseUp(e As MouseEventArgs)
             UpdateInput(mLastInput, e, mFirstInput.DoubleClick)
-            MyBase.OnMouseUp(e)
             mTool.DoMouseUp()
+            MyBase.OnMouseUp(e)
         End Sub
 
         Protected Overrides Sub OnMouseWheel(e As MouseEventArgs)
