@@ -318,7 +318,7 @@ Partial Public Class MDI_Form
     End Sub
 
     Public Sub MNU_EditRenumber()
-        MNU_EditRenumberWizard()
+        FORMWorkspace.RenumberAutomatic()
     End Sub
 
     ''' <summary>
@@ -336,7 +336,7 @@ Partial Public Class MDI_Form
     End Sub
 
     Public Sub MNU_EditRenumberIncrement()
-        MNU_EditRenumberWizard()
+        FORMWorkspace.RenumberIncrement()
     End Sub
 
     Public Sub MNU_EditGlobalPipes()

@@ -155,13 +155,15 @@ Partial Module WORKMOD
 
     ''' <summary>
     ''' Pops up the pipe and annotation draw tools and leaves the workspace in no drawing mode.
+    ''' The renumber wizard is no drawing mode: it stays until its own command or the renumber
+    ''' page's button ends it (menu commands such as zoom stay open to it).
     ''' </summary>
     Public Sub SetDrawToolsToUp()
 
 102:    With FORMWorkspace
 204:        .ToolboxAnnotation.Checked = False
 206:        .ToolboxPipe.Checked = False
-208:        .WorkspaceMode = workspaceModeEnum.workspaceModeNone
+208:        If .WorkspaceMode <> workspaceModeEnum.workspaceModeRenumberWizard Then .WorkspaceMode = workspaceModeEnum.workspaceModeNone
         End With
 
     End Sub

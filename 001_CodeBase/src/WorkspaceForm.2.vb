@@ -75,14 +75,15 @@ Partial Friend Class WorkspaceForm
         End Get
         Set(ByVal Value As workspaceModeEnum)
 
-            ' Both toolbox buttons, HoldWorkspaceState and the cursors are reset first. Each mode
-            ' then sets only what differs. None, RenumberWizard and any mode not listed end with
-            ' nothing checked and the default cursor.
+            ' Both toolbox buttons, HoldWorkspaceState, the renumber overlay and the cursors are
+            ' reset first. Each mode then sets only what differs. None, RenumberWizard and any mode
+            ' not listed end with nothing checked and the default cursor.
             mvarWorkspaceMode = Value
 
             ToolboxAnnotation.Checked = False
             ToolboxPipe.Checked = False
             HoldWorkspaceState = False
+            DiagramRenumber.Visible = False
 
             DiagramWS.Cursor = Cursors.Default
             DiagramWS.DefaultCursor = Cursors.Default
@@ -109,6 +110,13 @@ Partial Friend Class WorkspaceForm
                     HoldWorkspaceState = True
                 Case workspaceModeEnum.workspaceModeNone
                 Case workspaceModeEnum.workspaceModeRenumberWizard
+                    ' The renumber overlay covers the diagram, showing it as the workspace does,
+                    ' and takes the clicks that renumber its objects.
+                    DiagramRenumber.Observed = DiagramWS
+                    DiagramRenumber.DocScale = DiagramWS.DocScale
+                    DiagramRenumber.DocPosition = DiagramWS.DocPosition
+                    DiagramRenumber.Visible = True
+                    DiagramRenumber.BringToFront()
             End Select
 
         End Set

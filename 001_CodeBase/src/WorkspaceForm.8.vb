@@ -280,6 +280,46 @@ Partial Friend Class WorkspaceForm
 
     End Sub
 
+    ''' <summary>
+    ''' Edit, Renumber, Automatic: every junction, or every pipe (with its end junction as the
+    ''' renumber page says), in the order of their numbers, takes the page's next number as a
+    ''' click of the wizard would give it.
+    ''' </summary>
+    Friend Sub RenumberAutomatic()
+        RenumberAll(False)
+    End Sub
+
+    ''' <summary>
+    ''' Edit, Renumber, Increment: every junction, or every pipe, has its number raised by the
+    ''' renumber page's increment, the highest first so that none is given a number another one
+    ''' still holds.
+    ''' </summary>
+    Friend Sub RenumberIncrement()
+        RenumberAll(True)
+    End Sub
+
+    Private Sub RenumberAll(ByVal Increment As Boolean)
+        Dim Kind As Integer = GetOption(FORMMDI.Renumberer.FRM_ObjectRenumber, -1)
+        If Kind < 0 Then Exit Sub
+        Dim IsJct As Boolean = (Kind = 0)
+        Dim Indexes As New List(Of Integer)
+        For Index As Integer = 1 To If(IsJct, MaxJctIndex, MaxPipeIndex)
+            Indexes.Add(Index)
+        Next
+        Dim NumberOf As Func(Of Integer, Integer) = Function(Index) If(IsJct, JctObj(Index).Number, PipeObj(Index).Number)
+        Indexes.Sort(Function(a, b) NumberOf(a).CompareTo(NumberOf(b)))
+        If Increment Then Indexes.Reverse()
+
+        ClearOutputWindows(False, True, False, False, False)
+        RenumberFlag = True
+        For Each Index As Integer In Indexes
+            If Increment Then FORMMDI.Renumberer.TXT_NextNumber.Text = ToSTR(NumberOf(Index) + CInt(FORMMDI.Renumberer.TXT_RenumberIncrement.Text))
+            If IsJct Then RenumberJct(Index) Else RenumberPipe(Index)
+        Next
+        RenumberFlag = False
+        ModelChangeEffect(-1, False, False)
+    End Sub
+
     Private Sub DiagramRenumber_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles DiagramRenumber.MouseEnter
         SetRenumberCursor(False)
     End Sub

@@ -1,6 +1,7 @@
 Public Class WrkspaceRenumberUC
     Private Sub BTN_CloseRenumber_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTN_CloseRenumber.Click
         Call COMPDATA.ModelChangeEffect(-1, False, False)
+        FORMWorkspace.WorkspaceMode = workspaceModeEnum.workspaceModeNone
         FORMMDI.SetForRenumber(False) 'tracks that we are no longer renumbering
         Cursor.Current = System.Windows.Forms.Cursors.Default
     End Sub
