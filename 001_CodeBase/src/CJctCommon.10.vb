@@ -270,6 +270,8 @@ Partial Friend Class CJctCommon
             JctType = LocalJctType
             ' This must run before the ReDims below, which are sized from mvarMaxNumPipes.
             mvarInternalType.InitializeJctType(Dummy1, mvarMaxNumPipes, Dummy2)
+            ' A type that has special conditions starts with none (0) in place of "not used" (-1).
+            If mvarSpecialCondition = -1 AndAlso mvarInternalType.JctSupportsSpecialCondition Then mvarSpecialCondition = 0
             'This version number is stored in the RawData/new PDB file and used for upgrading purposes.
             JctDataVersion = mvarInternalType.JctTypeVerNum
             'Initialize pipe variables so the jct can be loaded from a db

@@ -981,16 +981,17 @@ Partial Module COMPDATA
         oldtype = 0
     End Enum
 
-    ' The special conditions the SCADA data read gives the objects, in this program's codes
-    ' (GlobalMod.SpecCondEnum): a closed check valve is closed; a running pump, an open valve and
-    ' the flow, position and pressure settings of controls leave the object in normal operation.
+    ' The special conditions Edit, Special Conditions (SetSelectedSpecial) turns on for the
+    ' selected objects, in this program's codes (GlobalMod.SpecCondEnum): each kind of junction and
+    ' a pipe takes its special condition, closed (a pump off, an assigned flow off), as the first
+    ' choice of the junction windows sets it; None turns it off.
     Public Enum SpecCondEnum
         None = GlobalMod.SpecCondEnum.SPECIAL_NONE
-        PumpOn = GlobalMod.SpecCondEnum.SPECIAL_NONE
-        ValveOpen = GlobalMod.SpecCondEnum.SPECIAL_NONE
-        FlowPosition = GlobalMod.SpecCondEnum.SPECIAL_NONE
-        ScadaValveFlow = GlobalMod.SpecCondEnum.SPECIAL_NONE
-        PressureSetting = GlobalMod.SpecCondEnum.SPECIAL_NONE
+        PumpOn = GlobalMod.SpecCondEnum.SPECIAL_CLOSED
+        ValveOpen = GlobalMod.SpecCondEnum.SPECIAL_CLOSED
+        FlowPosition = GlobalMod.SpecCondEnum.SPECIAL_CLOSED
+        ScadaValveFlow = GlobalMod.SpecCondEnum.SPECIAL_CLOSED
+        PressureSetting = GlobalMod.SpecCondEnum.SPECIAL_CLOSED
         CheckClosed = GlobalMod.SpecCondEnum.SPECIAL_CLOSED
     End Enum
 

@@ -487,7 +487,8 @@ NameExists:
         Dim i As Integer, MaxLength As Integer
         Dim s As String
         Dim tempstring As String
-        Dim S_LOCAL As String = "\"
+        ' The folder separator of this system ("\" on Windows).
+        Dim S_LOCAL As String = Path.DirectorySeparatorChar
 
         MaxLength = 50
         tempDrive = Path.GetPathRoot(ProjectDir)
@@ -500,7 +501,7 @@ NameExists:
                 s = Path.GetPathRoot(LastFile(i))
 
                 ' The displayed path is shortened to at most 50 characters. The tooltip holds the
-                ' full directory with a trailing backslash.
+                ' full directory with a trailing separator.
                 tempstring = TrimFileName(tempDir & S_LOCAL & tempFile, MaxLength)
 
                 Select Case i

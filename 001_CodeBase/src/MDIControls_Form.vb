@@ -227,15 +227,6 @@ Friend Class MDIControls_Form
             tabTop.SelectedTabPage = tbScenario
             tabTop.SelectedTabPage = tbGraphList
         End If
-        ' The map follows the visual report diagram only while that window is active. Otherwise it
-        ' follows the workspace.
-        If FORMMDI.PrimaryWindowActive = PrimaryWindowEnum.VISUAL_REPORT_WINDOW Then
-            FormOverview.DiagramMap.Observed = CType(FORMVisual.DiagramVR, GoView)
-            FormOverview.Text = "Visual Report Overview"
-        Else
-            FormOverview.DiagramMap.Observed = CType(FORMWorkspace.DiagramWS, GoView)
-            FormOverview.Text = "Workspace Overview"
-        End If
     End Sub
 
     Private Sub rbModuleSelect_ItemClick(sender As Object, e As ItemClickEventArgs) Handles rbModuleSelect.ItemClick

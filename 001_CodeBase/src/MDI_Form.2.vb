@@ -314,7 +314,7 @@ Partial Public Class MDI_Form
     End Sub
 
     Public Sub MNU_EditSpecialConditions()
-        SetSpclCondMenu(Not FORMMenus.tb_Edit_specialconditions.Checked)
+        SetSelectedSpecial()
     End Sub
 
     Public Sub MNU_EditRenumber()
@@ -363,11 +363,21 @@ Partial Public Class MDI_Form
         Dim LocNameForm As New NameForm
         LocNameForm.Text = "Create Group"
         If LocNameForm.ShowDialog(Me) <> DialogResult.OK Then Exit Sub
-        WkspGroups.AddGroup(LocNameForm.TXT_Name.Text)
+        If Not WkspGroups.AddGroup(LocNameForm.TXT_Name.Text) Then Exit Sub
+        ' The new group, the last one, holds the selected pipes and junctions.
+        With WkspGroups(WkspGroups.NumGroups)
+            For i As Integer = 1 To NumberSelectedPipes
+                .AddPipe(PipeObj(SelectPipeArray(i)).Number)
+            Next
+            For i As Integer = 1 To NumberSelectedJunctions
+                .AddJct(JctObj(SelectJctArray(i)).Number)
+            Next
+        End With
     End Sub
 
     Public Sub MNU_EditGroupManager()
-        MNU_EditGroupSelect()
+        Dim TempForm As New GroupManagerForm
+        TempForm.SetUpGroupManagerForm(False, CGroup.grouptypeEnum.grouptypeGeneral)
     End Sub
 
     Public Sub MNU_Edit_SelectIcon()
@@ -814,6 +824,9 @@ Partial Public Class MDI_Form
     End Sub
 
     Public Sub MNU_ArrangeLock()
+        ' The command turns the lock over: the state shown (the selection's) is reversed, and
+        ' CheckLock applies it to the selected objects.
+        If GetLockState() = 0 Then SetLockState(1) Else SetLockState(0)
         CheckLock()
     End Sub
 

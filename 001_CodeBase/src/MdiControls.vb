@@ -131,6 +131,15 @@ Public Class MDIControls
             tabTop.SelectedTabPage = tbGraphList
 
         End If
+        ' The map follows the visual report diagram only while that window is active. Otherwise it
+        ' follows the workspace.
+        If FORMMDI.PrimaryWindowActive = PrimaryWindowEnum.VISUAL_REPORT_WINDOW Then
+            FormOverview.DiagramMap.Observed = CType(FORMVisual.DiagramVR, Northwoods.Go.GoView)
+            FormOverview.Text = "Visual Report Overview"
+        Else
+            FormOverview.DiagramMap.Observed = CType(FORMWorkspace.DiagramWS, Northwoods.Go.GoView)
+            FormOverview.Text = "Workspace Overview"
+        End If
     End Sub
 
 

@@ -146,11 +146,13 @@ Partial Module WORKMOD
 
         Cursor.Current = Cursors.WaitCursor
         FNum = FreeFile()
-        FileOpen(FNum, MergeFile, OpenMode.Input, OpenAccess.Default, OpenShare.Shared)
+        FileOpen(FNum, MergePath, OpenMode.Input, OpenAccess.Default, OpenShare.Shared)
         TextLine = LineInput(FNum)
         TextLine = Trim(TextLine)
 
-        If Not Left(TextLine, 17) = "AFT ARROW VERSION" Then
+        ' The first line is the header the program writes, "<SHORT NAME> VERSION <n> INPUT FILE".
+        Dim Header As String = ToUpperAFT(GetAppVersionString(5)) & " VERSION"
+        If Not Left(TextLine, Len(Header)) = Header Then
             'Input file is not an ARROW input file
             Cursor.Current = Cursors.Default
             LongMsg = "Input file is not an " & AFTAppName & " input file."
@@ -159,9 +161,9 @@ Partial Module WORKMOD
             Exit Sub
         End If
 
-        ' Strips the 17-character header prefix and keeps the number after it; for example "AFT
-        ' ARROW VERSION 9.0" leaves " 9.0", and Val ignores the leading blank to give 9.0.
-        TextLine = Right(TextLine, Len(TextLine) - 17)
+        ' Strips the header prefix and keeps the number after it; for example "RENVEVIA ARROW
+        ' VERSION 6 INPUT FILE" leaves " 6 INPUT FILE", and Val ignores the leading blank to give 6.
+        TextLine = Right(TextLine, Len(TextLine) - Len(Header))
         FileVersion = Val(TextLine)
         ' Only a file whose version equals the running version merges without a prompt. Older
         ' files are always refused, and newer files need the user to confirm.
@@ -430,7 +432,7 @@ Partial Module WORKMOD
             ' The section is read from the start of the file again on a fresh handle because the
             ' first handle was already closed.
             FNum = FreeFile()
-            FileOpen(FNum, MergeFile, OpenMode.Input, OpenAccess.Default, OpenShare.Shared)
+            FileOpen(FNum, MergePath, OpenMode.Input, OpenAccess.Default, OpenShare.Shared)
             FindHeading(FNum, "[RAW DATA SETS]", pResult, False, False)
             ReadNumberOfItems(FNum, "Number Raw Data Sets", NumMergeRawDataSets, pResult, False)
             ' A missing section or count is treated as zero raw data sets.

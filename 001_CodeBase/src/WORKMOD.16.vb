@@ -89,9 +89,40 @@ Partial Module WORKMOD
         FORMWorkspace.UndoString = BoundaryText
         FORMWorkspace.UndoFlag = editEnum.EditGO
 
+        ' The selection's extent: its pipes' vertices and its junctions' centres.
+        MaxCornerLeft = Single.MaxValue
+        MaxCornerTop = Single.MaxValue
+        MaxCornerRight = Single.MinValue
+        MaxCornerBottom = Single.MinValue
+        For PLoop = 1 To NumberSelectedPipes
+            MyComponent = PipeObj(SelectPipeArray(PLoop))
+            For CompIndex = 1 To MyComponent.NumVerticies
+                MaxCornerLeft = Math.Min(MaxCornerLeft, MyComponent.Xwksp(CompIndex))
+                MaxCornerRight = Math.Max(MaxCornerRight, MyComponent.Xwksp(CompIndex))
+                MaxCornerTop = Math.Min(MaxCornerTop, MyComponent.Ywksp(CompIndex))
+                MaxCornerBottom = Math.Max(MaxCornerBottom, MyComponent.Ywksp(CompIndex))
+            Next
+        Next
+        For JLoop = 1 To NumberSelectedJunctions
+            MyJunction = JctObj(SelectJctArray(JLoop))
+            MaxCornerLeft = Math.Min(MaxCornerLeft, MyJunction.CenterX)
+            MaxCornerRight = Math.Max(MaxCornerRight, MyJunction.CenterX)
+            MaxCornerTop = Math.Min(MaxCornerTop, MyJunction.CenterY)
+            MaxCornerBottom = Math.Max(MaxCornerBottom, MyJunction.CenterY)
+        Next
+        MyComponent = Nothing
+        MyJunction = Nothing
+        ' The workspace has no right or bottom edge: only the left and top ones (0) pull objects back.
+        MaxXWorkspace = Single.MaxValue
+        MaxYWorkspace = Single.MaxValue
+
         'find center of current object
         RotateCenterX = (MaxCornerLeft + MaxCornerRight) / 2
         RotateCenterY = (MaxCornerTop + MaxCornerBottom) / 2
+        ' A quarter turn swaps the extent's width and height about the centre; the centre is moved
+        ' as far as needed to keep the turned selection off negative coordinates.
+        RotateCenterX = Math.Max(RotateCenterX, (MaxCornerBottom - MaxCornerTop) / 2)
+        RotateCenterY = Math.Max(RotateCenterY, (MaxCornerRight - MaxCornerLeft) / 2)
 
         'now determine how far we'd have to move the objects to keep them in the view
         'fist initialize all variables
@@ -154,9 +185,14 @@ Partial Module WORKMOD
             JunctionNumber = SelectJctArray(JLoop)
             MyJunction = JctObj(JunctionNumber)
 
+            DeltaX = MyJunction.CenterX - RotateCenterX
+            DeltaY = MyJunction.CenterY - RotateCenterY
+
             'construct Local copies
             TempX = -Direction * DeltaY   'negative due to mirror image nature of Y axis
             TempY = Direction * DeltaX
+            'apply to output world coordinates (the junction's centre)
+            MyJunction.GoJunction.Center = New PointF(RotateCenterX + TempX, RotateCenterY + TempY)
 
             MyJunction = Nothing
         Next
@@ -248,6 +284,9 @@ Partial Module WORKMOD
             For JLoop = 1 To NumberSelectedJunctions
                 'Loop through the selected objects
                 JunctionNumber = SelectJctArray(JLoop)
+                With JctObj(JunctionNumber).GoJunction
+                    .Center = New PointF(.Center.X + MaxCornerLeft - MaxCornerRight, .Center.Y + MaxCornerTop - MaxCornerBottom)
+                End With
             Next
             'Annotation
             For ControlLoop = 1 To NumberSelectedAnnotations
