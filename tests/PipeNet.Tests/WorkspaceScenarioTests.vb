@@ -114,4 +114,196 @@ Public Class WorkspaceScenarioTests
         Assert.True(PipeExistsInLayer(1, 1))
     End Sub
 
+    ' The pipe tool draws a pipe from J4 to J1 with the workspace's own mouse events: the pipe stays
+    ' on the diagram, runs from J4's centre to J1's and joins both junctions once.
+    <Fact>
+    Public Sub PipeDrawnWithThePipeToolJoinsTwoJunctions()
+        BuildFourJunctionModel(100)
+        Dim Start As Drawing.PointF = JctCentre(4), Finish As Drawing.PointF = JctCentre(1)
+        GetType(WorkspaceForm).GetMethod("ToolboxPipe_MouseDown", Hidden).Invoke(FORMWorkspace, New Object() {FORMWorkspace.ToolboxPipe, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)})
+        Drag(Start, Finish)
+        Assert.Equal(4, MaxPipeIndex)
+        With PipeObj(4)
+            Assert.Same(FORMWorkspace.DiagramWS.Document, .GoPipe.Document)
+            Assert.Equal(Start, .GoPipe.RealLink.GetPoint(0))
+            Assert.Equal(Finish, .GoPipe.RealLink.GetPoint(.GoPipe.RealLink.PointsCount - 1))
+            Assert.Equal(JctIndexFromTag(4), .UpstreamJctIndex)
+            Assert.Equal(JctIndexFromTag(1), .DownstreamJctIndex)
+        End With
+        ' J1 and J4 held one pipe each; now each holds the new one too, once.
+        Assert.Equal({-1, 4}, JctPipes(1))
+        Assert.Equal({3, -4}, JctPipes(4))
+    End Sub
+
+    ' A junction clicked and then dragged by the mouse moves by the drag (64, 64 on the 32 grid)
+    ' and its pipes' ends go with it.
+    <Fact>
+    Public Sub JunctionDraggedByMouseTakesItsPipesAlong()
+        BuildFourJunctionModel(100)
+        Dim Start As Drawing.PointF = JctCentre(2)
+        Click(Start)
+        Drag(Start, New Drawing.PointF(Start.X + 64, Start.Y + 64))
+        Dim Moved As Drawing.PointF = JctCentre(2)
+        Assert.InRange(Moved.X - Start.X, 63, 65)
+        Assert.InRange(Moved.Y - Start.Y, 63, 65)
+        Assert.Equal(New Drawing.PointF(Start.X + 64, Start.Y + 64), PipeObj(1).GoPipe.RealLink.GetPoint(1))
+        Assert.Equal(New Drawing.PointF(Start.X + 64, Start.Y + 64), PipeObj(2).GoPipe.RealLink.GetPoint(0))
+        Assert.Equal(JctIndexFromTag(2), PipeObj(1).DownstreamJctIndex)
+        Assert.Equal(JctIndexFromTag(2), PipeObj(2).UpstreamJctIndex)
+    End Sub
+
+    ' Edit, Renumber, Wizard with next number 10 and step 5 (junctions only): a click on J3 in the
+    ' renumber overlay makes it J10 and its pipes' ends follow; Wizard again ends the mode. Automatic
+    ' from 100 then numbers the junctions in the order of their numbers (1, 2, 4, 10): 100, 105,
+    ' 115, 110 for J1, J2, J3, J4.
+    <Fact>
+    Public Sub RenumberWizardAndAutomatic()
+        BuildFourJunctionModel(100)
+        ClickCommand(FORMMenus.tb_Edit_RenumberWizard)
+        Assert.True(FORMWorkspace.DiagramRenumber.Visible)
+        FORMMDI.Renumberer.OPT_ObjectRenumber_JctOnly.Checked = True
+        FORMMDI.Renumberer.TXT_NextNumber.Text = "10"
+        FORMMDI.Renumberer.TXT_RenumberIncrement.Text = "5"
+        Dim Overlay As Northwoods.Go.GoView = FORMWorkspace.DiagramRenumber
+        Dim Point As Drawing.Point = Overlay.ConvertDocToView(JctCentre(3))
+        Dim e As New MouseEventArgs(MouseButtons.Left, 1, Point.X, Point.Y, 0)
+        GetType(Control).GetMethod("OnMouseDown", Hidden).Invoke(Overlay, New Object() {e})
+        GetType(Control).GetMethod("OnMouseUp", Hidden).Invoke(Overlay, New Object() {e})
+        GetType(Control).GetMethod("OnClick", Hidden).Invoke(Overlay, New Object() {EventArgs.Empty})
+        Assert.Equal(10, JctObj(3).Number)
+        Assert.Equal(10, PipeObj(2).DownstreamJctLabel)
+        Assert.Equal(10, PipeObj(3).UpstreamJctLabel)
+        Assert.Equal("15", FORMMDI.Renumberer.TXT_NextNumber.Text)
+        ClickCommand(FORMMenus.tb_Edit_RenumberWizard)
+        Assert.Equal(workspaceModeEnum.workspaceModeNone, FORMWorkspace.WorkspaceMode)
+        Assert.False(FORMWorkspace.DiagramRenumber.Visible)
+
+        FORMMDI.Renumberer.TXT_NextNumber.Text = "100"
+        ClickCommand(FORMMenus.tb_Edit_RenumberAutomatic)
+        Assert.Equal({100, 105, 115, 110}, Enumerable.Range(1, 4).Select(Function(j) JctObj(j).Number).ToArray())
+        Assert.Equal(115, PipeObj(3).UpstreamJctLabel)
+    End Sub
+
+    ' Edit, Groups, Create Group with everything selected makes a group holding the four junctions
+    ' and three pipes; Group Manager opens the group manager.
+    <Fact>
+    Public Sub CreatedGroupHoldsTheSelection()
+        BuildFourJunctionModel(100)
+        FORMMDI.MNU_EditSelectAll()
+        Dialogs.Answer(Of NameForm)(Sub(f)
+                                         f.TXT_Name.Text = "Loop"
+                                         f.BTN_OK.PerformClick()
+                                     End Sub)
+        ClickCommand(FORMMenus.tb_Edit_GroupCreate)
+        Dim Group As CGroup = WkspGroups(WkspGroups.GetGroupNameIndex("Loop", CGroup.grouptypeEnum.grouptypeGeneral))
+        Assert.Equal({1, 2, 3, 4}, Enumerable.Range(1, Group.NumJcts).Select(Function(i) Group.JctTag(i)).ToArray())
+        Assert.Equal({1, 2, 3}, Enumerable.Range(1, Group.NumPipes).Select(Function(i) Group.PipeTag(i)).ToArray())
+        Dim Opened As Boolean
+        Dialogs.Answer(Of GroupManagerForm)(Sub(f)
+                                                 Opened = True
+                                                 f.BTN_OK.PerformClick()
+                                             End Sub)
+        ClickCommand(FORMMenus.tb_Edit_GroupManager)
+        Assert.True(Opened)
+    End Sub
+
+    ' Edit, Special Conditions on the valve J3, picked by a click on the workspace, closes it (1);
+    ' the command again opens it (0).
+    <Fact>
+    Public Sub SpecialConditionClosesTheSelectedValve()
+        BuildFourJunctionModel(100)
+        Click(JctCentre(3))
+        Assert.Equal(1, NumberSelectedJunctions)
+        ClickCommand(FORMMenus.tb_Edit_specialconditions)
+        Assert.Equal(1, JctObj(3).SpecialCondition)
+        ClickCommand(FORMMenus.tb_Edit_specialconditions)
+        Assert.Equal(0, JctObj(3).SpecialCondition)
+    End Sub
+
+    ' View, Find puts the caret in the search box of the main toolbar; "J3" typed there lists J3
+    ' alone, and picking it selects J3 on the workspace.
+    <Fact>
+    Public Sub FindSelectsTheObjectTyped()
+        BuildFourJunctionModel(100)
+        ClickCommand(FORMMenus.tb_View_Find)
+        Dim Box As C1.Win.C1List.C1Combo = FORMMDI.SearchUC.C1Combo1
+        Assert.True(FORMMDI.SearchUC.Visible)
+        GetType(Control).GetMethod("OnEnter", Hidden).Invoke(Box, New Object() {EventArgs.Empty})
+        Box.Text = "J3"
+        GetType(Control).GetMethod("OnKeyUp", Hidden).Invoke(Box, New Object() {New KeyEventArgs(Keys.D3)})
+        Assert.Equal(1, Box.ListCount)
+        Box.SelectedIndex = 0
+        GetType(ComboBox).GetMethod("OnDropDownClosed", Hidden).Invoke(Box, New Object() {EventArgs.Empty})
+        Assert.Equal(1, FORMWorkspace.DiagramWS.Selection.Count)
+        Assert.True(FORMWorkspace.DiagramWS.Selection.Contains(JctObj(3).GoJunction))
+    End Sub
+
+    ' File, Merge with the sample model (3 junctions, 2 pipes, saved by the program) adds them to
+    ' the open model, which lies below the sample's junctions (y 96): 7 junctions and 5 pipes, the
+    ' merged pipes joining the merged junctions.
+    <Fact>
+    Public Sub MergeAddsASavedModel()
+        BuildFourJunctionModel(400)
+        Dialogs.AnswerFile(IO.Path.Combine(IO.Path.GetDirectoryName(GetType(MDI_Form).Assembly.Location), "Sample.aro"))
+        ClickCommand(FORMMenus.tb_File_Merge)
+        Assert.Equal(7, MaxJctIndex)
+        Assert.Equal(5, MaxPipeIndex)
+        Assert.Equal(5, PipeObj(4).UpstreamJctIndex)
+        Assert.Equal(6, PipeObj(4).DownstreamJctIndex)
+        Assert.Equal(2, PipeObj(1).DownstreamJctIndex)
+    End Sub
+
+    Private Const Hidden As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+
+    ''' <summary>
+    ''' Four junctions on a square of side 200 (assigned pressures J1, J4, a branch J2, a valve J3)
+    ''' from (100, Top), and pipes J1-J2, J2-J3, J3-J4, added the way the API adds them.
+    ''' </summary>
+    Private Shared Sub BuildFourJunctionModel(ByVal Top As Integer)
+        Dim Api As New AFTAPI.AFTAPIService
+        Assert.Equal("", Api.AFTAPIAddJctByCoords(JunctionTypeEnum.PRESSURE_KNOWN, 1, 100, Top))
+        Assert.Equal("", Api.AFTAPIAddJctByCoords(JunctionTypeEnum.BRANCH, 2, 300, Top))
+        Assert.Equal("", Api.AFTAPIAddJctByCoords(JunctionTypeEnum.VALVE, 3, 300, Top + 200))
+        Assert.Equal("", Api.AFTAPIAddJctByCoords(JunctionTypeEnum.PRESSURE_KNOWN, 4, 100, Top + 200))
+        For Each p As Integer() In {New Integer() {1, 1, 2}, New Integer() {2, 2, 3}, New Integer() {3, 3, 4}}
+            Assert.Equal("", Api.AFTAPIAddPipe(p(0), p(1), p(2)))
+        Next
+        AutoConnectAll(False)
+        Application.DoEvents()
+    End Sub
+
+    Private Shared Function JctCentre(ByVal Tag As Integer) As Drawing.PointF
+        Return JctObj(JctIndexFromTag(Tag)).GoJunction.Image.Center
+    End Function
+
+    Private Shared Function JctPipes(ByVal Tag As Integer) As Integer()
+        Dim Jct As CJctCommon = JctObj(JctIndexFromTag(Tag))
+        Return Enumerable.Range(1, Jct.NumberOfPipes).Select(Function(k) Jct.PipeNumber(k)).ToArray()
+    End Function
+
+    ''' <summary>A mouse event on the workspace at a document point, through the view's own handling.</summary>
+    Private Shared Sub Mouse(ByVal Kind As String, ByVal At As Drawing.PointF)
+        Dim Point As Drawing.Point = FORMWorkspace.DiagramWS.ConvertDocToView(At)
+        Dim e As New MouseEventArgs(MouseButtons.Left, If(Kind = "Down", 1, 0), Point.X, Point.Y, 0)
+        GetType(Control).GetMethod("OnMouse" & Kind, Hidden).Invoke(FORMWorkspace.DiagramWS, New Object() {e})
+    End Sub
+
+    Private Shared Sub Click(ByVal At As Drawing.PointF)
+        Mouse("Down", At)
+        Mouse("Up", At)
+    End Sub
+
+    Private Shared Sub Drag(ByVal From As Drawing.PointF, ByVal Upto As Drawing.PointF)
+        Mouse("Down", From)
+        For i As Integer = 1 To 5
+            Mouse("Move", New Drawing.PointF(From.X + (Upto.X - From.X) * i / 5, From.Y + (Upto.Y - From.Y) * i / 5))
+        Next
+        Mouse("Up", Upto)
+    End Sub
+
+    ''' <summary>A click on a menu command, as the main window's command holder passes it on.</summary>
+    Private Shared Sub ClickCommand(ByVal Command As C1.Win.C1Command.C1Command)
+        GetType(MDI_Form).GetMethod("Command_Click", Hidden).Invoke(FORMMDI, New Object() {Command, New C1.Win.C1Command.ClickEventArgs(New C1.Win.C1Command.C1CommandLink(Command))})
+    End Sub
+
 End Class
