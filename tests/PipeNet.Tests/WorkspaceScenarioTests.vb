@@ -80,6 +80,14 @@ Public Class WorkspaceScenarioTests
                                          f.TXT_Name.Text = "Child"
                                          f.BTN_OK.PerformClick()
                                      End Sub)
+        ' The test's air has none of the database's property data: each scenario loaded (the new
+        ' child, the base, the child again) asks, and the model's fluid is kept.
+        For Each Load As Integer In {1, 2, 3}
+            Dialogs.Answer(Of GeneralOptionsForm)(Sub(f)
+                                                       f.OPT_GeneralOptions_Option2.Checked = True
+                                                       f.BTN_OK.PerformClick()
+                                                   End Sub)
+        Next
         Click(Manager, Manager.tsb_CreateChild)
         Assert.EndsWith("Child", ScenarioMgr.CurrentPathName)
         PipeObj(1).ID = 0.07
