@@ -25,7 +25,8 @@ Friend Class CJctGenComp
     Public RestrictedAreaSqFt As Single
     ' Loss multipliers by diameter: X the diameter, Y groups 1 to 8 as AddLossMultiplier_Arrow writes them.
     Private mvarLossMultipliers As CRawDataSet
-    ' 0 a constant loss value, otherwise a variable loss given by the curve fit or X-Y data.
+    ' Loss model, as the window's options number it: 3 a resistance curve given by the curve fit or
+    ' X-Y data, any other a constant K (LossValueUser).
     Public LossType As Integer
     Public PressureType As Integer
     Public PressureUnits As String
@@ -735,7 +736,7 @@ Friend Class CJctGenComp
         Dim i As Integer
 
         JctPropertiesOK = True
-        If LossType = 0 Then
+        If LossType <> 3 Then
             Defined = (mvarUserLossValue >= 0)
         ElseIf CurveFitType = 2 Then
             i = COMPDATA.RawDataManager.GetDataSetIndex(Parent.RawDataFileName)

@@ -11,12 +11,13 @@ Partial Friend Class CJctHeatExch
         CostWithDiam = optlevelEnum.optlevelCostInObjective
     End Enum
 
-    ' Loss models of the heat exchanger (LossType).
+    ' Loss models of the heat exchanger (LossType), as the rest of the class and its window number
+    ' them (0 is no loss model given).
     Private Enum LossTypes
-        LossTypeK = 0
-        LossTypePressureLoss = 1
+        LossTypeK = 1
         LossTypeCp = 2
-        LossTypeTubeBank = 3
+        LossTypePressureLoss = 3
+        LossTypeTubeBank = 4
     End Enum
 
     ' Status of one line of the junction's property definition.

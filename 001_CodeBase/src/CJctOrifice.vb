@@ -51,7 +51,8 @@ Friend Class CJctOrifice
     Public RestrictedAreaSqFt As Single
     ' Loss multipliers by diameter: X the diameter, Y groups 1 to 8 as AddLossMultiplier_Arrow writes them.
     Private mvarLossMultipliers As CRawDataSet
-    ' 0 a constant loss value, otherwise a variable loss given by the curve fit or X-Y data.
+    ' Loss model, as the window's options number it: 0 a discharge coefficient, 1 (2 in older files)
+    ' a constant K (both LossValueUser), 3 a resistance curve given by the curve fit or X-Y data.
     Public LossType As Integer
     Public PressureType As Integer
     Public PressureUnits As String
@@ -768,7 +769,7 @@ Friend Class CJctOrifice
         Dim i As Integer
 
         JctPropertiesOK = True
-        If LossType = 0 Then
+        If LossType <> 3 Then
             Defined = (mvarUserLossValue >= 0)
         ElseIf CurveFitType = 2 Then
             i = COMPDATA.RawDataManager.GetDataSetIndex(Parent.RawDataFileName)

@@ -454,6 +454,54 @@ Friend Class CJctPressureKnown
     End Sub
 
     ''' <summary>
+    ''' Writes the header of this type's Model Data column ParamNum into the grid's current row from
+    ''' column GridCol + 1 on, leaving GridCol on the last column written: a value and its units
+    ''' take two columns. The codes are those FillJctTypeMDSelection offers.
+    ''' </summary>
+    Public Sub LoadJctTypeMDHeader(ByRef LocalGrid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic, ByRef GridCol As Integer, ByRef ParamNum As Integer)
+        Dim Headers() As String
+
+        Select Case ParamNum
+            Case jctpresknownlistItems.jctpresknownlistFluidName : Headers = {"Fluid"}
+            Case jctpresknownlistItems.jctpresknownlistPressure : Headers = {"Pressure", "Pressure" & vbCrLf & "Units"}
+            Case jctpresknownlistItems.jctpresknownlistTemperature : Headers = {"Temperature", "Temperature" & vbCrLf & "Units"}
+            Case jctpresknownlistItems.jctpresknownlistStagnation : Headers = {"Pressure" & vbCrLf & "Type"}
+            Case jctpresknownlistItems.jctpresknownlistOptFlag : Headers = {"Sizing" & vbCrLf & "Level"}
+            Case jctpresknownlistItems.jctpresknownlistCostDBDesc : Headers = {"Cost" & vbCrLf & "Database"}
+            Case Else : Exit Sub
+        End Select
+        With LocalGrid
+            For i As Integer = 0 To Headers.Length - 1
+                GridCol = GridCol + 1
+                .Col = GridCol
+                .Text = Headers(i)
+                SetGridColAlignment(LocalGrid, If(i = 1, C1.Win.C1FlexGrid.TextAlignEnum.LeftBottom, C1.Win.C1FlexGrid.TextAlignEnum.RightBottom), GridCol, 1, C1.Win.C1FlexGrid.TextAlignEnum.CenterTop)
+            Next i
+        End With
+    End Sub
+
+    ''' <summary>
+    ''' Appends this junction's value of Model Data column ParamNum to ClipString as tab-led columns,
+    ''' as many as LoadJctTypeMDHeader gives the column (a value without units leaves both empty).
+    ''' </summary>
+    Public Sub FillJctTypeMDGrid(ByRef ParentObj As CJctCommon, ByRef LocalGrid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic, ByRef ParamNum As Integer, ByRef ClipString As String)
+        Select Case ParamNum
+            Case jctpresknownlistItems.jctpresknownlistFluidName
+                ClipString = ClipString & vbTab & Trim(FluidName)
+            Case jctpresknownlistItems.jctpresknownlistPressure
+                If UnitsExist(PressureUnits) Then ClipString = ClipString & vbTab & ToSTR(Pressure) & vbTab & Trim(PressureUnits) Else ClipString = ClipString & vbTab & vbTab
+            Case jctpresknownlistItems.jctpresknownlistTemperature
+                If UnitsExist(TemperatureUnits) Then ClipString = ClipString & vbTab & ToSTR(Temperature) & vbTab & Trim(TemperatureUnits) Else ClipString = ClipString & vbTab & vbTab
+            Case jctpresknownlistItems.jctpresknownlistStagnation
+                ClipString = ClipString & vbTab & If(Stagnation = 0, "Stagnation", "Static")
+            Case jctpresknownlistItems.jctpresknownlistOptFlag
+                ClipString = ClipString & vbTab & If(mvarOptimizeFlag = 3, "Cost in Sizing", If(mvarOptimizeFlag = 2, "Cost Report Only", "None"))
+            Case jctpresknownlistItems.jctpresknownlistCostDBDesc
+                ClipString = ClipString & vbTab & Trim(JctCostDBDesc)
+        End Select
+    End Sub
+
+    ''' <summary>
     ''' Takes the column list from the shared object of this type in AllJctTypeObj.
     ''' </summary>
     Public Sub TransferMDSettings()

@@ -510,7 +510,8 @@ EventExitSub:
                 ChkJctNum(Me, ErrorFlag)
             End If
         End If
-        CheckParameterMagnitude(TXT_Loss, "Loss Factor", 0.0, MagnitudeValueTypeEnum.magnitudeLessThan, 0.0, MagnitudeValueTypeEnum.magnitudeNoMaximum, ErrorFlag, False)
+        ' The loss factor is the K factor model's; the resistance curve hides it.
+        If OPT_Loss_KConstant.Checked Then CheckParameterMagnitude(TXT_Loss, "Loss Factor", 0.0, MagnitudeValueTypeEnum.magnitudeLessThan, 0.0, MagnitudeValueTypeEnum.magnitudeNoMaximum, ErrorFlag, False)
         CheckSpecWinPressure(TXT_InitialPressure, CMB_InitialPressureUnits, "Initial Pressure", ErrorFlag, OPT_InitialPressure_Pressure.Checked)
         CheckSpecWinTemperature(TXT_InitialTemperature, CMB_InitialTemperatureUnits, ErrorFlag)
         CheckParameterMagnitude(TXT_DesignFactorJct, "Design Factor", 0.0, MagnitudeValueTypeEnum.magnitudeEqualOrLessThan, 0.0, MagnitudeValueTypeEnum.magnitudeNoMaximum, ErrorFlag, False)

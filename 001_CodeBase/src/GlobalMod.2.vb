@@ -1787,11 +1787,11 @@ Module GlobalMod
         curvefittypeXYInterpolation
         curvefittypeLast
         ''' <summary>
-        ''' Cubic spline and variable Kv against Reynolds number fits, numbered below the others so
-        ''' that curvefittypeLast stays the last of the general fits.
+        ''' The names the junction windows' curve display gives two of these fits: the resistance
+        ''' curve's polynomial of pressure against flow, and the variable K against Reynolds number.
         ''' </summary>
-        curvefittypeCubic = -7
-        curvefittypeVariableKvsRe = -8
+        curvefittypeCubic = curvefittypePolynomial
+        curvefittypeVariableKvsRe = curvefittypeVariableK
     End Enum
     
     Public Enum customjctstatusEnum

@@ -12,11 +12,12 @@ Partial Friend Class ScreenForm
     Private Const screentypeResCrys As Integer = 3
     Private Const screentypeUserDefined As Integer = 4
 
-    ' Loss models (JScreen.LossType), the Tag values of the OPT_Loss buttons; none checked gives
-    ' -1. The Arrow types are loss types of older files, shown as a constant K.
+    ' Loss models (JScreen.LossType): the Tag values of the OPT_Loss buttons (1 K factor, 3
+    ' resistance curve); none checked gives -1. A constant K without its value (2) and the Arrow
+    ' types are loss types of older files, shown as a constant K.
     Private Enum lossModelTypeEnum
         losstypeNone = -1
-        losstypeK_Const = 1
+        losstypeK_Const = 2
         losstypeCrane = 3
         losstypeArrow7 = 7
         losstypeArrow8 = 8
@@ -99,7 +100,7 @@ Partial Friend Class ScreenForm
                 Select Case .LossType
                     Case lossModelTypeEnum.losstypeArrow8, lossModelTypeEnum.losstypeArrow7
                         OPT_Loss_KConstant.Checked = True
-                    Case lossModelTypeEnum.losstypeK_Const
+                    Case 1, lossModelTypeEnum.losstypeK_Const
                         OPT_Loss_KConstant.Checked = True
                     Case lossModelTypeEnum.losstypeCrane
                         OPT_Loss_ResistanceCurve.Checked = True
@@ -423,8 +424,8 @@ Partial Friend Class ScreenForm
 
             .LossType = GetOption(FRM_LossModel, -1)
             Select Case .LossType
-                ' K constant and Crane models store 0 as the user loss value. Every other
-                ' model reads TXT_Loss.
+                ' A constant K without its value and the resistance curve store 0 as the user
+                ' loss value. Every other model (the K factor) reads TXT_Loss.
                 Case lossModelTypeEnum.losstypeK_Const, lossModelTypeEnum.losstypeCrane
                     .LossValueUser = 0
                 Case Else
