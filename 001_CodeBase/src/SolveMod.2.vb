@@ -23,6 +23,7 @@ Partial Module SolveMod
         kViscosity
         kPressureGradient
         kHeatRate
+        kFraction
     End Enum
 
     ''' <summary>
@@ -62,6 +63,8 @@ Partial Module SolveMod
                 F = Convert_To_PsiaPerFt(Units)
             Case ValueKindEnum.kHeatRate
                 F = Convert_To_Btu_p_s(Units)
+            Case ValueKindEnum.kFraction
+                F = Convert_To_Decimal(Units)
             Case Else
                 Return Value
         End Select
@@ -358,6 +361,10 @@ Partial Module SolveMod
                     Case pumpsumOutputEnum.pumpsumMassFlow : V = JctValue(j, JctOutputParameters.OUT_JCT_M_THRU, Kind)
                     Case pumpsumOutputEnum.pumpsumDP : V = -JctValue(j, JctOutputParameters.OUT_JCT_DPO, Kind)
                     Case pumpsumOutputEnum.pumpsumDH : V = -JctValue(j, JctOutputParameters.OUT_JCT_DH, Kind)
+                    Case pumpsumOutputEnum.pumpsumSpeed : V = JctResults(j).Speed : Kind = ValueKindEnum.kFraction
+                    Case pumpsumOutputEnum.pumpsumOverallEff : V = JctResults(j).Efficiency : Kind = ValueKindEnum.kFraction
+                    Case pumpsumOutputEnum.pumpsumOverallPower : V = JctResults(j).Power : Kind = ValueKindEnum.kHeatRate
+                    Case pumpsumOutputEnum.pumpsumCompRatio : V = SafeDiv(JctResults(j).PStagOut, JctResults(j).PStagIn)
                 End Select
             End If
             If ConvertUnits Then V = ConvertFromSolver(V, Kind, Units)

@@ -91,6 +91,9 @@ Module SolveMod
         Dim MdotNet As Double
         Dim MdotThru As Double
         Dim K As Double
+        Dim Speed As Double 'pump or compressor: speed, a fraction of the curve's
+        Dim Power As Double 'pump or compressor: power, Btu/sec
+        Dim Efficiency As Double 'pump or compressor: overall efficiency, a fraction
     End Structure
 
     ''' <summary>Gravitational acceleration, ft/s2.</summary>
@@ -161,13 +164,18 @@ Module SolveMod
     Private NodeEqn() As Integer
     Private JctNodeIn() As Integer
     Private JctNodeOut() As Integer
+    Private JctNodeExit() As Integer 'fixed node of the known pressure a junction discharges to (ExitBoundary)
+    Private TeeLegNode(,) As Integer 'tee or wye, pipe 1 to 3: the node at that pipe's end
+    Private TeeLegElem(,) As Integer 'tee or wye, pipe 1 to 3: the leg element from that node
 
     Private NumElems As Integer
-    Private ElemKind() As Integer '1 = pipe, 2 = junction loss, 3 = pump or compressor, 4 = control valve
+    Private ElemKind() As Integer '1 = pipe, 2 = junction loss, 3 = pump or compressor, 4 = control valve, 5 = relief valve, 6 = tee or wye leg
     Private ElemObj() As Integer
     Private ElemFrom() As Integer
     Private ElemTo() As Integer
     Private ElemK() As Double
+    Private ElemLaw() As Boolean 'junction loss given as a pressure drop against flow (JunctionLossDP) instead of a K
+    Private ElemOffset() As Double 'tee or wye leg: pressure drop from the pipe end to the junction, psid (UpdateTeeLosses)
     Private ElemArea() As Double
     Private ElemMdot() As Double
     Private ElemFf() As Double
@@ -463,10 +471,13 @@ Module SolveMod
 
     ''' <summary>
     ''' Builds nodes and elements. Each junction has one node; a junction with two pipes and a
-    ''' loss (valve), a pump (curve or fixed flow) or a control valve (PRV, PSV, FCV) gets a second
-    ''' node so that its loss, pump or valve is an element between its inlet and outlet side.
-    ''' Tanks and assigned-pressure junctions fix their node pressure; assigned-flow junctions add
-    ''' an external flow.
+    ''' loss (JunctionLossK), a pump or compressor, a control valve or an internal relief valve
+    ''' gets a second node so that its loss, pump or valve is an element between its inlet and
+    ''' outlet side. Tanks and assigned-pressure junctions fix their node pressure; assigned-flow
+    ''' junctions add an external flow; a junction that discharges to a known pressure
+    ''' (ExitBoundary) gets a fixed node at that pressure and its loss or relief valve as an
+    ''' element to it; a tee or wye with the detailed loss model gets a node at each pipe's end,
+    ''' joined to its own node by a leg element that takes the tee's loss of that leg.
     ''' </summary>
     Private Function BuildNetwork(ByRef Msg As String) As Boolean
         Dim j, p, n, e As Integer
@@ -476,28 +487,35 @@ Module SolveMod
         Dim NumFixed As Integer
         Dim Reached() As Boolean
         Dim Changed As Boolean
+        Dim IsLaw As Boolean
+        Dim PExit, TExit As Double
 
         Msg = ""
         ReDim JctNodeIn(MaxJctIndex)
         ReDim JctNodeOut(MaxJctIndex)
-        ReDim NodeP(2 * MaxJctIndex + 1)
-        ReDim NodeT(2 * MaxJctIndex + 1)
-        ReDim NodeFixed(2 * MaxJctIndex + 1)
-        ReDim NodeFlowIn(2 * MaxJctIndex + 1)
-        ReDim NodeFlowInT(2 * MaxJctIndex + 1)
-        ReDim NodeElev(2 * MaxJctIndex + 1)
-        ReDim NodeJct(2 * MaxJctIndex + 1)
-        ReDim NodeActive(2 * MaxJctIndex + 1)
-        ReDim NodeEqn(2 * MaxJctIndex + 1)
-        ReDim ElemKind(MaxPipeIndex + MaxJctIndex + 1)
-        ReDim ElemObj(MaxPipeIndex + MaxJctIndex + 1)
-        ReDim ElemFrom(MaxPipeIndex + MaxJctIndex + 1)
-        ReDim ElemTo(MaxPipeIndex + MaxJctIndex + 1)
-        ReDim ElemK(MaxPipeIndex + MaxJctIndex + 1)
-        ReDim ElemArea(MaxPipeIndex + MaxJctIndex + 1)
-        ReDim ElemMdot(MaxPipeIndex + MaxJctIndex + 1)
-        ReDim ElemFf(MaxPipeIndex + MaxJctIndex + 1)
-        ReDim ElemState(MaxPipeIndex + MaxJctIndex + 1)
+        ReDim JctNodeExit(MaxJctIndex)
+        ReDim TeeLegNode(MaxJctIndex, 3)
+        ReDim TeeLegElem(MaxJctIndex, 3)
+        ReDim NodeP(4 * MaxJctIndex + 1)
+        ReDim NodeT(4 * MaxJctIndex + 1)
+        ReDim NodeFixed(4 * MaxJctIndex + 1)
+        ReDim NodeFlowIn(4 * MaxJctIndex + 1)
+        ReDim NodeFlowInT(4 * MaxJctIndex + 1)
+        ReDim NodeElev(4 * MaxJctIndex + 1)
+        ReDim NodeJct(4 * MaxJctIndex + 1)
+        ReDim NodeActive(4 * MaxJctIndex + 1)
+        ReDim NodeEqn(4 * MaxJctIndex + 1)
+        ReDim ElemKind(MaxPipeIndex + 4 * MaxJctIndex + 1)
+        ReDim ElemObj(MaxPipeIndex + 4 * MaxJctIndex + 1)
+        ReDim ElemFrom(MaxPipeIndex + 4 * MaxJctIndex + 1)
+        ReDim ElemTo(MaxPipeIndex + 4 * MaxJctIndex + 1)
+        ReDim ElemK(MaxPipeIndex + 4 * MaxJctIndex + 1)
+        ReDim ElemLaw(MaxPipeIndex + 4 * MaxJctIndex + 1)
+        ReDim ElemOffset(MaxPipeIndex + 4 * MaxJctIndex + 1)
+        ReDim ElemArea(MaxPipeIndex + 4 * MaxJctIndex + 1)
+        ReDim ElemMdot(MaxPipeIndex + 4 * MaxJctIndex + 1)
+        ReDim ElemFf(MaxPipeIndex + 4 * MaxJctIndex + 1)
+        ReDim ElemState(MaxPipeIndex + 4 * MaxJctIndex + 1)
         ReDim PipeElem(MaxPipeIndex)
         NumNodes = 0
         NumElems = 0
@@ -536,6 +554,17 @@ Module SolveMod
                 PSum += NodeP(n)
                 If NodeT(n) > 0 Then TSum += NodeT(n)
             End If
+            If JctObj(j).NumberOfPipes > 0 AndAlso JctObj(j).SpecialConditionSolver <= 0 AndAlso ExitBoundary(j, PExit, TExit) Then
+                NumNodes += 1
+                JctNodeExit(j) = NumNodes
+                NodeJct(NumNodes) = j
+                NodeElev(NumNodes) = NodeElev(n)
+                NodeFixed(NumNodes) = True
+                NodeP(NumNodes) = PExit
+                NodeT(NumNodes) = TExit
+                NumFixed += 1
+                PSum += PExit
+            End If
         Next j
 
         If NumFixed = 0 Then
@@ -548,11 +577,13 @@ Module SolveMod
             If JctObj(j) Is Nothing Then Continue For
             If JctObj(j).NumberOfPipes <> 2 Then Continue For
             If NodeFixed(JctNodeIn(j)) Then Continue For
-            K = JunctionLossK(j)
-            Dim IsPump As Boolean = JctObj(j).JctType = JunctionTypeEnum.PUMP AndAlso JctObj(j).JPump.PumpType <= 2
-            'pressure reducing, pressure sustaining and flow control valves
-            Dim IsControl As Boolean = JctObj(j).JctType = JunctionTypeEnum.CONTROL_VALVE AndAlso JctObj(j).JControlValve.ValveType <= 2
-            If K > 0 Or IsPump Or IsControl Or JctObj(j).SpecialConditionSolver > 0 Then
+            If JctNodeExit(j) > 0 Then Continue For
+            K = JunctionLossK(j, IsLaw)
+            Dim IsPump As Boolean = JctObj(j).JctType = JunctionTypeEnum.PUMP AndAlso JctObj(j).JPump.PumpType <= 5
+            'pressure reducing, pressure sustaining, flow control and constant pressure drop valves
+            Dim IsControl As Boolean = JctObj(j).JctType = JunctionTypeEnum.CONTROL_VALVE AndAlso JctObj(j).JControlValve.ValveType <= 3
+            Dim IsRelief As Boolean = JctObj(j).JctType = JunctionTypeEnum.RELIEF_VALVE AndAlso JctObj(j).JReliefValve.ValveType <> 3
+            If K > 0 Or IsLaw Or IsPump Or IsControl Or IsRelief Or JctObj(j).SpecialConditionSolver > 0 Then
                 InPipe = JctObj(j).PipeIndex(1)
                 OutPipe = JctObj(j).PipeIndex(2)
                 If PipeObj(OutPipe).DownstreamJctIndex = j And PipeObj(InPipe).UpstreamJctIndex = j Then
@@ -566,13 +597,44 @@ Module SolveMod
                 'the second node belongs to the outlet pipe
                 If JctObj(j).SpecialConditionSolver <= 0 Then
                     NumElems += 1
-                    ElemKind(NumElems) = If(IsPump, 3, If(IsControl, 4, 2))
+                    ElemKind(NumElems) = If(IsPump, 3, If(IsControl, 4, If(IsRelief, 5, 2)))
                     ElemObj(NumElems) = j
                     ElemFrom(NumElems) = JctNodeIn(j)
                     ElemTo(NumElems) = JctNodeOut(j)
                     ElemK(NumElems) = K
+                    ElemLaw(NumElems) = IsLaw
                     ElemArea(NumElems) = Math.Min(PipeObj(InPipe).Area(diaChangeEnum.diaSolver), PipeObj(OutPipe).Area(diaChangeEnum.diaSolver))
                 End If
+            End If
+        Next j
+
+        'the loss or relief valve of a junction discharging to a known pressure, and tee or wye legs
+        For j = 1 To MaxJctIndex
+            If JctObj(j) Is Nothing Then Continue For
+            If JctNodeExit(j) > 0 Then
+                NumElems += 1
+                ElemKind(NumElems) = If(JctObj(j).JctType = JunctionTypeEnum.RELIEF_VALVE, 5, 2)
+                ElemObj(NumElems) = j
+                ElemFrom(NumElems) = JctNodeIn(j)
+                ElemTo(NumElems) = JctNodeExit(j)
+                ElemK(NumElems) = JunctionLossK(j, IsLaw)
+                ElemLaw(NumElems) = IsLaw
+                ElemArea(NumElems) = JctLossArea(j)
+            ElseIf JctObj(j).JctType = JunctionTypeEnum.TEE_AND_WYE AndAlso JctObj(j).NumberOfPipes = 3 AndAlso JctObj(j).JTeeWye.LossType = 1 Then
+                If NodeFixed(JctNodeIn(j)) Or JctObj(j).SpecialConditionSolver > 0 Then Continue For
+                For Leg As Integer = 1 To 3
+                    NumNodes += 1
+                    TeeLegNode(j, Leg) = NumNodes
+                    NodeJct(NumNodes) = j
+                    NodeElev(NumNodes) = NodeElev(JctNodeIn(j))
+                    NumElems += 1
+                    TeeLegElem(j, Leg) = NumElems
+                    ElemKind(NumElems) = 6
+                    ElemObj(NumElems) = j
+                    ElemFrom(NumElems) = NumNodes
+                    ElemTo(NumElems) = JctNodeIn(j)
+                    ElemArea(NumElems) = PipeObj(JctObj(j).PipeIndex(Leg)).Area(diaChangeEnum.diaSolver)
+                Next Leg
             End If
         Next j
 
@@ -657,6 +719,11 @@ Module SolveMod
 
     ''' <summary>Node at the end of pipe PipeIndex that touches junction JctIndex.</summary>
     Private Function PipeEndNode(ByVal PipeIndex As Integer, ByVal JctIndex As Integer) As Integer
+        If TeeLegNode(JctIndex, 1) > 0 Then
+            For k As Integer = 1 To 3
+                If JctObj(JctIndex).PipeIndex(k) = PipeIndex Then Return TeeLegNode(JctIndex, k)
+            Next k
+        End If
         If JctNodeOut(JctIndex) = JctNodeIn(JctIndex) Then Return JctNodeIn(JctIndex)
         'two-node junction: the pipe that flows into the junction by its own direction is on the inlet side
         Dim InPipe As Integer = JctObj(JctIndex).PipeIndex(1)
@@ -672,23 +739,28 @@ Module SolveMod
     End Function
 
     ''' <summary>
-    ''' Loss factor K of a two-pipe junction, referenced to the smaller connected pipe area. Valves
-    ''' and check valves give K directly or through Cv or Kv (K = 891 d^4 / Cv^2 with d in inches);
-    ''' area changes and heat exchangers with a loss coefficient give their solver loss value, a
-    ''' control valve its fully open K (FullyOpenK). Other junction types join their pipes without
-    ''' a loss.
+    ''' Loss factor K of a junction's loss element, referenced to the smaller connected pipe area
+    ''' (JctLossArea). Valves, check valves and relief valves give K directly or through Cv or Kv
+    ''' (K = 891 d^4 / Cv^2 with d in inches); screens, venturis, bends, general components,
+    ''' orifices and relief valves their K referenced to their base area (JctBaseArea), or the K
+    ''' of their discharge coefficient (K_Orifice_From_Cd); a spray the K of its CdA; area changes
+    ''' and heat exchangers with a loss coefficient their solver loss value, a control valve its
+    ''' fully open K (FullyOpenK). The loss models the windows number 3 (resistance curve), the
+    ''' 3-K and equivalent length bends and the fire sprinkler K give no K but IsLaw True: their
+    ''' pressure drop is JunctionLossDP. Other junction types join their pipes without a loss.
     ''' </summary>
-    Private Function JunctionLossK(ByVal j As Integer) As Double
+    Private Function JunctionLossK(ByVal j As Integer, Optional ByRef IsLaw As Boolean = False) As Double
         Dim K As Double = 0
         Dim Cv As Double
         Dim dIn As Double
         Dim A As Double
 
+        IsLaw = False
+        A = JctLossArea(j)
+        dIn = Math.Sqrt(4 * A / Math.PI) * 12
         With JctObj(j)
             Select Case .JctType
                 Case JunctionTypeEnum.VALVE
-                    A = Math.Min(PipeObj(.PipeIndex(1)).Area(diaChangeEnum.diaSolver), PipeObj(.PipeIndex(2)).Area(diaChangeEnum.diaSolver))
-                    dIn = Math.Sqrt(4 * A / Math.PI) * 12
                     Select Case .JValve.LossType
                         Case 0 'Cv
                             Cv = .JValve.LossValue(diaChangeEnum.diaSolver)
@@ -701,8 +773,6 @@ Module SolveMod
                             If .JValve.BaseAreaSqFt > 0 And A > 0 Then K = K * (A / .JValve.BaseAreaSqFt) ^ 2
                     End Select
                 Case JunctionTypeEnum.CHECK_VALVE
-                    A = Math.Min(PipeObj(.PipeIndex(1)).Area(diaChangeEnum.diaSolver), PipeObj(.PipeIndex(2)).Area(diaChangeEnum.diaSolver))
-                    dIn = Math.Sqrt(4 * A / Math.PI) * 12
                     Select Case .JCheckValve.LossType
                         Case 0 'Cv
                             Cv = .JCheckValve.LossValue(diaChangeEnum.diaSolver)
@@ -719,10 +789,111 @@ Module SolveMod
                     K = .JAreaChange.LossValue(diaChangeEnum.diaSolver)
                 Case JunctionTypeEnum.HEAT_EXCH
                     If .JHeatExch.LossType = 1 Then K = .JHeatExch.LossValue(diaChangeEnum.diaSolver)
+                    IsLaw = (.JHeatExch.LossType = 3)
+                Case JunctionTypeEnum.SCREEN_LOSS
+                    K = .JScreen.LossValue(diaChangeEnum.diaSolver) * (A / JctBaseArea(j, .JScreen.BaseAreaType, .JScreen.BaseAreaValue, .JScreen.BaseAreaUnits)) ^ 2
+                    IsLaw = (.JScreen.LossType = 3)
+                Case JunctionTypeEnum.GENCOMP
+                    K = .JGenComp.LossValue(diaChangeEnum.diaSolver) * (A / JctBaseArea(j, .JGenComp.BaseAreaType, .JGenComp.BaseAreaValue, .JGenComp.BaseAreaUnits)) ^ 2
+                    IsLaw = (.JGenComp.LossType = 3)
+                Case JunctionTypeEnum.VENTURI
+                    If .JVenturi.LossType = 0 Then 'Cd of the throat
+                        K = K_Orifice_From_Cd(.JVenturi.LossValue(diaChangeEnum.diaSolver), CSng(FlowAreaSqFt(.JVenturi.FlowArea, .JVenturi.FlowAreaUnits, 0) / A))
+                    Else
+                        K = .JVenturi.LossValue(diaChangeEnum.diaSolver) * (A / JctBaseArea(j, .JVenturi.BaseAreaType, .JVenturi.BaseAreaValue, .JVenturi.BaseAreaUnits)) ^ 2
+                    End If
+                    IsLaw = (.JVenturi.LossType = 3)
+                Case JunctionTypeEnum.ORIFICE
+                    If .JOrifice.LossType = 0 Then 'Cd of the orifice
+                        K = K_Orifice_From_Cd(.JOrifice.LossValue(diaChangeEnum.diaSolver), CSng(FlowAreaSqFt(.JOrifice.FlowAreaSolver, .JOrifice.FlowAreaUnits, .JOrifice.FlowAreaType) / A))
+                    Else
+                        K = .JOrifice.LossValue(diaChangeEnum.diaSolver) * (A / JctBaseArea(j, .JOrifice.BaseAreaType, .JOrifice.BaseAreaValue, .JOrifice.BaseAreaUnits)) ^ 2
+                    End If
+                    IsLaw = (.JOrifice.LossType = 3)
+                Case JunctionTypeEnum.ELBOW
+                    'smooth, standard and mitre bends: the K the window computes (CalcBend_K), user: its K
+                    If .JElbow.ElbowType <= 3 Then K = .JElbow.LossValue(diaChangeEnum.diaSolver) * (A / JctBaseArea(j, .JElbow.BaseAreaType, .JElbow.BaseAreaValue, .JElbow.BaseAreaUnits)) ^ 2
+                    IsLaw = (.JElbow.ElbowType = 4 Or .JElbow.ElbowType = 5)
+                Case JunctionTypeEnum.RELIEF_VALVE
+                    Select Case .JReliefValve.LossType
+                        Case 0, 5 'Cv
+                            Cv = .JReliefValve.LossValue(diaChangeEnum.diaSolver)
+                            If Cv > 0 Then K = 891.0# * dIn ^ 4 / Cv ^ 2
+                        Case 7, 8 'Kv
+                            Cv = Kv_To_Cv(.JReliefValve.LossValue(diaChangeEnum.diaSolver))
+                            If Cv > 0 Then K = 891.0# * dIn ^ 4 / Cv ^ 2
+                        Case Else 'K referenced to the valve base area
+                            K = .JReliefValve.LossValue(diaChangeEnum.diaSolver)
+                            If .JReliefValve.BaseAreaSqFt > 0 Then K = K * (A / .JReliefValve.BaseAreaSqFt) ^ 2
+                    End Select
+                    IsLaw = (.JReliefValve.LossType = 3)
+                Case JunctionTypeEnum.SPRAY
+                    'its discharge CdA (per hole, of every sparger hole): mdot = CdA (2 rho dP)^0.5
+                    If .JSpray.LossType = 0 And .JSpray.CdASolver > 0 Then K = (A / (.JSpray.CdASolver * If(.JSpray.SprayType = 1, .JSpray.SpargerHolesSolver, 1))) ^ 2
+                    IsLaw = (.JSpray.LossType = 1 Or .JSpray.LossType = 3)
             End Select
         End With
-        If K < 0 Then K = 0
+        If IsLaw Or K < 0 Then K = 0
         Return K
+    End Function
+
+    ''' <summary>Smaller area (ft2) of the pipes connected to junction j.</summary>
+    Private Function JctLossArea(ByVal j As Integer) As Double
+        Dim A As Double = 0
+        For k As Integer = 1 To Math.Min(JctObj(j).NumberOfPipes, 2)
+            Dim Ak As Double = PipeObj(JctObj(j).PipeIndex(k)).Area(diaChangeEnum.diaSolver)
+            If A = 0 Or Ak < A Then A = Ak
+        Next k
+        Return A
+    End Function
+
+    ''' <summary>
+    ''' Area (ft2) a junction's loss value is referenced to, by its base area type: the upstream
+    ''' (0, 4) or downstream (1, 5) pipe, a user area (2) or diameter (3) in Units.
+    ''' </summary>
+    Private Function JctBaseArea(ByVal j As Integer, ByVal BaseType As Integer, ByVal BaseValue As Single, ByVal Units As String) As Double
+        Dim k As Integer = 1
+        Select Case BaseType
+            Case BaseAreaTypeEnum.baseareaUserArea, BaseAreaTypeEnum.baseareaUserDiameter
+                If BaseValue > 0 And UnitsExist(Units) Then Return FlowAreaSqFt(BaseValue, Units, BaseType - 2)
+            Case BaseAreaTypeEnum.baseareaDownstream, BaseAreaTypeEnum.baseareaDownstreamReduced
+                If JctObj(j).NumberOfPipes >= 2 Then k = 2
+        End Select
+        Return PipeObj(JctObj(j).PipeIndex(k)).Area(diaChangeEnum.diaSolver)
+    End Function
+
+    ''' <summary>Area (ft2) of Value in Units, given as an area (AreaType 0) or a diameter (1).</summary>
+    Private Function FlowAreaSqFt(ByVal Value As Single, ByVal Units As String, ByVal AreaType As Integer) As Double
+        If Value <= 0 Or Not UnitsExist(Units) Then Return 0
+        If AreaType = 1 Then Return Math.PI / 4 * (Value * Convert_To_Feet(Units)) ^ 2
+        Return Value * Convert_To_Feet_Squared(Units)
+    End Function
+
+    ''' <summary>
+    ''' True when junction j discharges to a known pressure: a spray, an exit orifice (ExitType -1)
+    ''' and an exit or inline exit relief valve (ValveType 2, 3). PExit (psia) and TExit (deg. R, 0
+    ''' when none is given) are that pressure and the temperature of the gas coming back from it.
+    ''' </summary>
+    Private Function ExitBoundary(ByVal j As Integer, ByRef PExit As Double, ByRef TExit As Double) As Boolean
+        TExit = 0
+        With JctObj(j)
+            Select Case .JctType
+                Case JunctionTypeEnum.SPRAY
+                    PExit = .JSpray.ExitPressureSolver
+                    If UnitsExist(.JSpray.ExitTemperatureUnits) Then TExit = ConvertTemperature(.JSpray.ExitTemperature, .JSpray.ExitTemperatureUnits, "deg. R")
+                    Return True
+                Case JunctionTypeEnum.ORIFICE
+                    If .JOrifice.ExitType <> -1 Or .NumberOfPipes <> 1 Then Return False
+                    PExit = ConvertPressure(.JOrifice.BackPressure, .JOrifice.BackPressureUnits, "psia", GetPAmbientAt(PressureAmbientLocationEnum.UseElevation, 0, 0, .JctElevation(1), 0))
+                    If UnitsExist(.JOrifice.BackTemperatureUnits) Then TExit = ConvertTemperature(.JOrifice.BackTemperature, .JOrifice.BackTemperatureUnits, "deg. R")
+                    Return True
+                Case JunctionTypeEnum.RELIEF_VALVE
+                    If .JReliefValve.ValveType <> 2 And .JReliefValve.ValveType <> 3 Then Return False
+                    PExit = .JReliefValve.BackPressureSolver
+                    Return True
+            End Select
+        End With
+        Return False
     End Function
 
     ''' <summary>Sum of the fitting and loss factors of a pipe (dimensionless K).</summary>
@@ -809,8 +980,10 @@ Module SolveMod
     ''' fittings, acceleration and the weight of the gas:
     '''   Pa^2 - Pb^2 - 2 Pm^2 dz/(R T) = (G^2 R T / gc) (f L/D + K + 2 ln(Pup/Pdown)),  G = mdot / A
     ''' with the friction factor iterated on the Reynolds number. A junction loss uses
-    ''' dP = K G^2 / (2 rho_up gc); a pump gives its flow by PumpFlow, a control valve by
-    ''' ControlValveFlow from the flow of its fully open loss (a steep line when it has none).
+    ''' dP = K G^2 / (2 rho_up gc), or its pressure drop law (LawFlow); a pump gives its flow by
+    ''' PumpFlow, a control valve by ControlValveFlow and a relief valve by ReliefValveFlow from
+    ''' the flow of its fully open loss (a steep line when it has none); a tee or wye leg is a
+    ''' steep line about its loss (ElemOffset).
     ''' </summary>
     Private Function ElementFlow(ByVal e As Integer, ByVal Pa As Double, ByVal Pb As Double, ByRef Ff As Double) As Double
         Dim PaF, PbF, PmF, S, Den, Tup, Mdot, MdotOld, Re, Mu, D, L, Eps, A, Dz, RhoUp As Double
@@ -820,13 +993,16 @@ Module SolveMod
         A = ElemArea(e)
         If A <= 0 Then Return 0
         If ElemKind(e) = 3 Then Return PumpFlow(ElemObj(e), Pa, Pb)
+        If ElemKind(e) = 6 Then Return CV_CONDUCTANCE * (Pa - Pb - ElemOffset(e))
         PaF = Math.Max(Pa, 0.0001) * 144
         PbF = Math.Max(Pb, 0.0001) * 144
 
-        If ElemKind(e) = 2 Or ElemKind(e) = 4 Then
-            If ElemK(e) <= 0 Then
+        If ElemKind(e) = 2 Or ElemKind(e) = 4 Or ElemKind(e) = 5 Then
+            If ElemLaw(e) Then
+                Mdot = LawFlow(e, Pa, Pb)
+            ElseIf ElemK(e) <= 0 Then
                 Mdot = 0
-                If ElemKind(e) = 4 Then Mdot = CV_CONDUCTANCE * (Pa - Pb)
+                If ElemKind(e) >= 4 Then Mdot = CV_CONDUCTANCE * (Pa - Pb)
             ElseIf PaF >= PbF Then
                 Tup = NodeT(ElemFrom(e))
                 RhoUp = PaF / (FluidRg * Tup)
@@ -837,6 +1013,7 @@ Module SolveMod
                 Mdot = -A * Math.Sqrt(2 * RhoUp * GC * (PbF - PaF) / ElemK(e))
             End If
             If ElemKind(e) = 4 Then Return ControlValveFlow(e, Pa, Pb, Mdot)
+            If ElemKind(e) = 5 Then Return ReliefValveFlow(ElemObj(e), Pa, Mdot)
             Return Mdot
         End If
 
@@ -882,17 +1059,198 @@ Module SolveMod
     End Function
 
     ''' <summary>
+    ''' Mass flow (lbm/sec, positive from ElemFrom to ElemTo) through the junction loss of element
+    ''' e whose pressure drop is a law of the flow (JunctionLossDP, rising with the flow): the flow
+    ''' at which it equals the pressure difference, by bisection, at the upstream density.
+    ''' </summary>
+    Private Function LawFlow(ByVal e As Integer, ByVal Pa As Double, ByVal Pb As Double) As Double
+        Dim Up As Integer = If(Pa >= Pb, ElemFrom(e), ElemTo(e))
+        Dim Rho As Double = Math.Max(Math.Max(Pa, Pb), 0.0001) * 144 / (FluidRg * NodeT(Up))
+
+        If Pa = Pb Then Return 0
+        Return Math.Sign(Pa - Pb) * FlowAtDrop(Function(M) JunctionLossDP(ElemObj(e), ElemArea(e), M, Rho, NodeT(Up)), Math.Abs(Pa - Pb))
+    End Function
+
+    ''' <summary>
+    ''' Flow (lbm/sec, not negative) at which DropAt, rising with the flow, reaches DP: by doubling
+    ''' a bracket from 1 lbm/sec and bisection; no flow when DropAt is there already at no flow.
+    ''' </summary>
+    Private Function FlowAtDrop(ByVal DropAt As Func(Of Double, Double), ByVal DP As Double) As Double
+        Dim MLo As Double = 0
+        Dim MHi As Double = 1
+        Dim i As Integer
+
+        If DropAt(0) >= DP Then Return 0
+        Do While DropAt(MHi) < DP And i < 60
+            MLo = MHi
+            MHi = 2 * MHi
+            i += 1
+        Loop
+        For i = 1 To 200
+            Dim MMid As Double = (MLo + MHi) / 2
+            If DropAt(MMid) < DP Then MLo = MMid Else MHi = MMid
+            If MHi - MLo <= 0.000000000001 * MHi Then Exit For
+        Next i
+        Return (MLo + MHi) / 2
+    End Function
+
+    ''' <summary>
+    ''' Pressure drop (psid) of the loss of junction j at mass flow Mdot (lbm/sec, not negative)
+    ''' through area A (ft2) at density Rho (lbm/ft3) and temperature T (deg. R): a resistance
+    ''' curve (loss model 3) of pressure or head against volume flow, mass flow, velocity or
+    ''' Reynolds number in the junction's own units (curve fit constants, or its raw data set), a
+    ''' 3-K bend (K = K1/Re + Ki (1 + Kd/d^0.3), d in inches; Darby3KLossTypeValues_Elbows or the
+    ''' user's three K), an equivalent length bend (K = f L/D with the adjusted length), a fire
+    ''' sprinkler (Q = K n dP^0.5 in its flow and pressure units, gpm and psi when none).
+    ''' </summary>
+    Private Function JunctionLossDP(ByVal j As Integer, ByVal A As Double, ByVal Mdot As Double, ByVal Rho As Double, ByVal T As Double) As Double
+        Dim Obj As Object = JctObj(j).SpecificJunctionType
+        Dim D As Double = Math.Sqrt(4 * A / Math.PI)
+        Dim Re As Double = Mdot * D / (A * GasViscosity(T))
+        Dim Dyn As Double = Mdot * Mdot / (2 * Rho * A * A * GC) / 144
+        Dim K1, Ki, Kd As Single
+        Dim X, Y As Double
+        Dim i As Integer
+
+        If JctObj(j).JctType = JunctionTypeEnum.ELBOW Then
+            With JctObj(j).JElbow
+                If .ElbowType = 4 Then
+                    If .Darby3KLossType = darby3KresistanceLossTypeElbowEnum.userDefined Then
+                        K1 = .LossValueUser : Ki = .LossValueUser2 : Kd = .LossValueUser3
+                    Else
+                        Darby3KLossTypeValues_Elbows(.Darby3KLossType, K1, Ki, Kd)
+                    End If
+                    Return (K1 / Math.Max(Re, 1) + Ki * (1 + Kd / (D * 12) ^ 0.3)) * Dyn
+                End If
+                'equivalent length in feet (the metric table's in meters)
+                X = .LossValueUser2 * If(SystemData.AltLossFactorMethod = alternateLossMethodEnum.alternateLossMethodEquivLength_Metric, 3.28084, 1)
+                Return FrictionFactor(Re, 0) * X / D * Dyn
+            End With
+        End If
+        If JctObj(j).JctType = JunctionTypeEnum.SPRAY AndAlso JctObj(j).JSpray.LossType = 1 Then
+            With JctObj(j).JSpray
+                X = Mdot / Rho * Convert_From_CFS(If(UnitsExist(.FlowUnits), .FlowUnits, "gal/min"))
+                Y = .LossValue * If(.SprayType = 1, .SpargerHolesSolver, 1)
+                If Y <= 0 Then Return 0
+                Return (X / Y) ^ 2 * Convert_To_psid(If(UnitsExist(.PressureUnits), .PressureUnits, "psid"))
+            End With
+        End If
+
+        Select Case CInt(Obj.FlowType)
+            Case FlowTypeEnum.TYPE_VOLFLOW : X = Mdot / Rho * Convert_From_CFS(Obj.FlowUnits)
+            Case FlowTypeEnum.TYPE_MASSFLOW : X = Mdot * Convert_from_lbm_s(Obj.FlowUnits)
+            Case FlowTypeEnum.TYPE_VELOCITY : X = Mdot / (Rho * A) * Convert_From_FPS(Obj.FlowUnits)
+            Case Else : X = Re
+        End Select
+        If Obj.CurveFitType = 2 Then
+            i = COMPDATA.RawDataManager.GetDataSetIndex(JctObj(j).RawDataFileName)
+            If i > 0 Then Y = COMPDATA.RawDataManager.RawDataSet(i).GetInterpolatedValue(CSng(X), 1, True, False, 0)
+        Else
+            For i = 0 To Obj.NumCurveFitConsts - 1
+                Y += Obj.CurveFitConstant(i) * X ^ i
+            Next i
+        End If
+        If Obj.PressureType = 0 Then Return Y * Convert_To_Feet(Obj.PressureUnits) * Rho * G / GC / 144
+        Return Y * Convert_To_psid(Obj.PressureUnits)
+    End Function
+
+    ''' <summary>
+    ''' Mass flow (lbm/sec) through the relief valve of junction j for its inlet stagnation pressure
+    ''' Pa (psia) and the flow MOpen of the fully open valve: closed (no flow, none back) below its
+    ''' set pressure (CrackPressureSolver), open above it: CV_CONDUCTANCE * (Pa - set pressure),
+    ''' which holds the inlet at the set pressure, at most MOpen.
+    ''' </summary>
+    Private Function ReliefValveFlow(ByVal j As Integer, ByVal Pa As Double, ByVal MOpen As Double) As Double
+        Return Math.Max(0, Math.Min(MOpen, CV_CONDUCTANCE * (Pa - JctObj(j).JReliefValve.CrackPressureSolver)))
+    End Function
+
+    ''' <summary>
+    ''' Losses of the legs of every tee or wye with the detailed model from the last flows of its
+    ''' pipes: the common leg (the largest flow, in or out alone) has none, each other leg the drop
+    ''' K dP_c of TeeLegK (dP_c the dynamic pressure of the common leg at the junction's density),
+    ''' toward the junction for a leg flowing in and away from it for a leg flowing out.
+    ''' </summary>
+    Private Sub UpdateTeeLosses()
+        Dim j, k, c, o, p As Integer
+        Dim M(3), Rho, Dyn As Double
+
+        For j = 1 To MaxJctIndex
+            If JctObj(j) Is Nothing OrElse TeeLegNode(j, 1) = 0 Then Continue For
+            c = 1
+            'each leg's flow into the junction
+            For k = 1 To 3
+                p = JctObj(j).PipeIndex(k)
+                M(k) = 0
+                If PipeElem(p) > 0 Then M(k) = If(PipeObj(p).DownstreamJctIndex = j, 1, -1) * ElemMdot(PipeElem(p))
+            Next k
+            For k = 2 To 3
+                If Math.Abs(M(k)) > Math.Abs(M(c)) Then c = k
+            Next k
+            Rho = NodeP(JctNodeIn(j)) * 144 / (FluidRg * NodeT(JctNodeIn(j)))
+            Dyn = M(c) * M(c) / (2 * Rho * ElemArea(TeeLegElem(j, c)) ^ 2 * GC) / 144
+            For k = 1 To 3
+                ElemOffset(TeeLegElem(j, k)) = 0
+                If k = c Or M(c) = 0 Then Continue For
+                o = 6 - k - c 'the third leg
+                ElemOffset(TeeLegElem(j, k)) = Math.Sign(M(k)) * Dyn * TeeLegK(j, k, c, M(k) / M(c), ElemArea(TeeLegElem(j, k)) / ElemArea(TeeLegElem(j, c)), M(o) / M(c), ElemArea(TeeLegElem(j, o)) / ElemArea(TeeLegElem(j, c)), M(c) < 0)
+            Next k
+        Next j
+    End Sub
+
+    ''' <summary>
+    ''' Loss factor of leg k of tee or wye j, referenced to the velocity of its common leg c, for
+    ''' the flow ratio X (leg over common) and area ratio R (leg over common) of the leg and those
+    ''' of the third leg (XO, RO), when the flows join (Converging) or split. Pipes 1 and 2 are
+    ''' the straight run of a tee (TYType 0 sharp, 1 rounded, 2 area change), pipe 3 its branch;
+    ''' the two pipes of a wye (3) are both branches of pipe 3. A leg in line with the common leg
+    ''' is a run, every other leg a branch at the tee's angle. The factors are the program's tee
+    ''' data (TEEMod): for a rounded tee its branch and converging run tables; otherwise a branch
+    ''' takes A [1 + (X/R)^2 - 2 (1 - X)^2 - 2 cos(angle) X^2 / R] (A_Tee) when the flows join and
+    ''' A' [1 + (X/R)^2 - 2 (X/R) cos(angle)] (APrime) when they split; a run takes
+    ''' 1.55 XO - XO^2 (at an angle below 75 degrees 1 - (1 - XO)^2 - 2 cos(angle) XO^2 / RO) when
+    ''' they join and tau XO^2 (TAU) when they split, an area change tee's run
+    ''' K_DivergingAreaChange of its own flow and area ratio.
+    ''' </summary>
+    Private Function TeeLegK(ByVal j As Integer, ByVal k As Integer, ByVal c As Integer, ByVal X As Double, ByVal R As Double, ByVal XO As Double, ByVal RO As Double, ByVal Converging As Boolean) As Double
+        Dim TYType As Integer = JctObj(j).JTeeWye.TYType
+        Dim Angle As Single = JctObj(j).JTeeWye.Angle
+        Dim CosA As Double
+        Dim Xs As Single = CSng(Math.Abs(X)), Rs As Single = CSng(R), XOs As Single = CSng(Math.Abs(XO)), ROs As Single = CSng(RO)
+
+        If Angle <= 0 Then Angle = 90
+        CosA = Math.Cos(Angle * Math.PI / 180)
+        If TYType <= 2 And k <= 2 And c <= 2 Then
+            'the run
+            If Not Converging Then
+                If TYType = 2 Then Return K_DivergingAreaChange(Xs, Rs, Angle)
+                Return TEEMod.TAU(XOs, ROs) * XOs * XOs
+            End If
+            If TYType = 1 Then Return TeeConvergeStraightRoundData(XOs, ROs, Angle)
+            If Angle >= 75 Then Return 1.55 * XOs - XOs * XOs
+            Return 1 - (1 - XOs) ^ 2 - 2 * CosA * XOs * XOs / ROs
+        End If
+        'a branch
+        If TYType = 1 Then
+            If Converging Then Return TeeConvergeBranchRoundData(Xs, Rs, Angle)
+            Return TeeDivergeRoundData(Xs, Rs, Angle)
+        End If
+        If Converging Then Return A_Tee(Xs, Rs) * (1 + (Xs / Rs) ^ 2 - 2 * (1 - Xs) ^ 2 - 2 * CosA * Xs * Xs / Rs)
+        Return APrime(Xs, Rs, Angle) * (1 + (Xs / Rs) ^ 2 - 2 * (Xs / Rs) * CosA)
+    End Function
+
+    ''' <summary>
     ''' Mass flow (lbm/sec) through the control valve of element e for the stagnation pressures Pa
     ''' at its inlet and Pb at its outlet (psia) and the flow MOpen of the fully open valve. While
     ''' it controls (SolverFailureState 0), a pressure reducing valve (ValveType 0) passes
     ''' CV_CONDUCTANCE * (set point - Pb), which holds its outlet at the set point, a pressure
-    ''' sustaining valve (1) passes CV_CONDUCTANCE * (Pa - set point), which holds its inlet, and a
+    ''' sustaining valve (1) passes CV_CONDUCTANCE * (Pa - set point), which holds its inlet, a
+    ''' constant pressure drop valve (3) CV_CONDUCTANCE * (Pa - Pb - set drop), and a
     ''' flow control valve (2) its set flow (ControlType 1 mass, 0 volumetric at the inlet
     ''' density), at most MOpen. A static set point (Stagnation not 0) is held as the stagnation
     ''' pressure of the connected pipe's end at that pipe's last flow. A valve that has failed on
     ''' its inlet (1) or outlet (2) side takes that side's failure action (FailureActionInletSolver,
     ''' FailureActionOutletSolver: 0 open fully, else closed), or by default closes when its
-    ''' controlled side (PRV outlet, PSV inlet) is beyond the set point and opens fully when the
+    ''' controlled side (PRV outlet, PSV and PDCV inlet) is beyond the set point and opens fully when the
     ''' set point is out of reach. ElemState(e) is the state these pressures call for: failed on
     ''' the controlled side when the controlled flow is negative, on the other side (FCV inlet)
     ''' when it is more than MOpen, else 0.
@@ -911,9 +1269,9 @@ Module SolveMod
                 End If
                 n = ElemTo(e)
             Else
-                n = If(.ValveType = 1, ElemFrom(e), ElemTo(e))
+                n = If(.ValveType = 0, ElemTo(e), ElemFrom(e))
                 PSet = .PressureControlSolver
-                If .Stagnation <> 0 Then
+                If .Stagnation <> 0 And .ValveType <> 3 Then
                     For k = 1 To 2
                         p = JctObj(j).PipeIndex(k)
                         If PipeEndNode(p, j) = n And PipeElem(p) > 0 Then Call StaticState(ElemMdot(PipeElem(p)), PipeObj(p).Area(diaChangeEnum.diaSolver), NodeP(n), NodeT(n), PStatic, TStatic, Rho, V, Mach, Sonic)
@@ -921,6 +1279,8 @@ Module SolveMod
                     If PStatic > 0 Then PSet = PSet * NodeP(n) / PStatic
                 End If
                 If .ValveType = 0 Then MSet = CV_CONDUCTANCE * (PSet - Pb) Else MSet = CV_CONDUCTANCE * (Pa - PSet)
+                'a constant pressure drop valve holds Pa - Pb at its set drop
+                If .ValveType = 3 Then MSet = CV_CONDUCTANCE * (Pa - Pb - .PressureControlSolver)
             End If
 
             'the controlled side is n: 1 inlet, 2 outlet
@@ -945,43 +1305,102 @@ Module SolveMod
 
     ''' <summary>
     ''' Mass flow (lbm/sec) through the pump or compressor junction j for the stagnation pressures
-    ''' Pa at its inlet and Pb at its outlet (psia). A fixed volumetric flow pump (PumpType 1) gives
-    ''' its flow at the inlet density, a fixed mass flow pump (2) its flow; a pump curve (0) gives
-    ''' the flow at which its rise (CompressorDP at the solver speed and the inlet density) is
-    ''' Pb - Pa, by bisection on the curve falling with flow, and no flow when the outlet is at or
-    ''' above the shut-off rise.
+    ''' Pa at its inlet and Pb at its outlet (psia), for the whole station (NumberParallelPumps in
+    ''' parallel, NumberSeriesPumps in series, each taking the entered values). A fixed volumetric
+    ''' flow (PumpType 1) gives its flow at the inlet density, a fixed mass flow (2) its flow; a
+    ''' fixed head rise (3), pressure rise (4) or compression ratio (5) is held by a steep line
+    ''' (CV_CONDUCTANCE) about that outlet pressure. A curve (0) gives the flow at which its rise
+    ''' (PumpRise at the speed SpeedSolver) is Pb - Pa, by bisection on the curve falling with
+    ''' flow, and no flow when the outlet is at or above the shut-off rise. A controlled curve
+    ''' (variable speed, ControlType 1 volumetric flow, 2 mass flow, 4 discharge pressure, 6
+    ''' suction pressure) holds its set flow, or its pressure by a steep line; with ControlIfExceeded
+    ''' 1 it controls only when the set point is exceeded at the entered speed and 2 only when that
+    ''' falls below it (else it runs at the entered speed).
     ''' </summary>
     Private Function PumpFlow(ByVal j As Integer, ByVal Pa As Double, ByVal Pb As Double) As Double
         Dim Pump As CJctPump = JctObj(j).JPump
         Dim DP As Double = Pb - Pa
-        Dim MLo As Double = 0
-        Dim MHi As Double = 1
-        Dim i As Integer
+        Dim Rho As Double = JctInletDensity(j, Pa)
+        Dim MSet, MCurve As Double
 
         Select Case Pump.PumpType
-            Case 1 : Return Pump.CompressorDesignFlowVol(diaChangeEnum.diaSolver) * CSng(JctInletDensity(j, Pa))
-            Case 2 : Return Pump.DesignFlowHead * Convert_To_lbm_s(Pump.DesignFlowHeadUnits)
+            Case 1 : Return Pump.NumberParallelPumps * Pump.CompressorDesignFlowVol(diaChangeEnum.diaSolver) * CSng(Rho)
+            Case 2 : Return Pump.NumberParallelPumps * Pump.DesignFlowHead * Convert_To_lbm_s(Pump.DesignFlowHeadUnits)
+            Case 3 : Return CV_CONDUCTANCE * (Pump.NumberSeriesPumps * Pump.DesignFlowHead * Convert_To_Feet(Pump.DesignFlowHeadUnits) * Rho * G / GC / 144 - DP)
+            Case 4 : Return CV_CONDUCTANCE * (Pump.NumberSeriesPumps * Pump.DesignFlowHead * Convert_To_psid(Pump.DesignFlowHeadUnits) - DP)
+            Case 5 : Return CV_CONDUCTANCE * (Pa * Pump.DesignFlowHead ^ Pump.NumberSeriesPumps - Pb)
         End Select
-        If PumpRise(j, 0, Pa) <= DP Then Return 0
-        Do While PumpRise(j, MHi, Pa) > DP And i < 60
-            MLo = MHi
-            MHi = 2 * MHi
-            i += 1
-        Loop
-        For i = 1 To 200
-            Dim MMid As Double = (MLo + MHi) / 2
-            If PumpRise(j, MMid, Pa) > DP Then MLo = MMid Else MHi = MMid
-            If MHi - MLo <= 0.000000000001 * MHi Then Exit For
-        Next i
-        Return (MLo + MHi) / 2
+        'the curve's rise falls with the flow: its negative rises to -DP
+        MCurve = FlowAtDrop(Function(M) -PumpRise(j, M, Pa), -DP)
+
+        Select Case Pump.ControlType
+            Case 1 : MSet = Pump.CompressorControlFlowVol * Rho
+            Case 2 : MSet = Pump.PumpControlFlow
+            Case 4 : MSet = CV_CONDUCTANCE * (Pump.PumpControlPressure(CSng(PumpDynPressure(j, JctNodeOut(j)))) - Pb)
+            Case 6 : MSet = CV_CONDUCTANCE * (Pa - Pump.PumpControlPressure(CSng(PumpDynPressure(j, JctNodeIn(j)))))
+            Case Else : Return MCurve
+        End Select
+        'the set point is exceeded at the entered speed when that gives more flow (less for a
+        'suction pressure, which more flow would lower)
+        Select Case Pump.ControlIfExceeded
+            Case 1 : Return If(Pump.ControlType = 6, Math.Max(MSet, MCurve), Math.Min(MSet, MCurve))
+            Case 2 : Return If(Pump.ControlType = 6, Math.Min(MSet, MCurve), Math.Max(MSet, MCurve))
+        End Select
+        Return MSet
     End Function
 
     ''' <summary>
-    ''' Rise (psid) of the curve of pump junction j at Mdot (lbm/sec), at the solver speed and the
-    ''' inlet density for the inlet pressure Pa (psia).
+    ''' Rise (psid) of the pump or compressor station j at its flow Mdot (lbm/sec): the curve of one
+    ''' pump (CompressorDP) at Mdot over the pumps in parallel, at Speed (a fraction of the curve's;
+    ''' SpeedSolver when none is given) and the inlet density for the inlet pressure Pa (psia),
+    ''' times the pumps in series.
     ''' </summary>
-    Private Function PumpRise(ByVal j As Integer, ByVal Mdot As Double, ByVal Pa As Double) As Double
-        Return CompressorDP(j, Mdot, True, JctObj(j).JPump.SpeedSolver * 100, False, False, CSng(JctInletDensity(j, Pa)))
+    Private Function PumpRise(ByVal j As Integer, ByVal Mdot As Double, ByVal Pa As Double, Optional ByVal Speed As Double = -1) As Double
+        With JctObj(j).JPump
+            If Speed < 0 Then Speed = .SpeedSolver
+            Return .NumberSeriesPumps * CompressorDP(j, Mdot / .NumberParallelPumps, True, CSng(Speed * 100), False, False, CSng(JctInletDensity(j, Pa)))
+        End With
+    End Function
+
+    ''' <summary>
+    ''' Dynamic pressure (psid) at node n of pump junction j, from the last flow of the pipe that
+    ''' ends there, when the pump controls a static pressure (ControlPressureStagnation not 0), which
+    ''' PumpControlPressure adds to its set point; else 0.
+    ''' </summary>
+    Private Function PumpDynPressure(ByVal j As Integer, ByVal n As Integer) As Double
+        Dim p, k As Integer
+        Dim PStatic, TStatic, Rho, V, Mach, Sonic As Double
+        If JctObj(j).JPump.ControlPressureStagnation = 0 Then Return 0
+        For k = 1 To JctObj(j).NumberOfPipes
+            p = JctObj(j).PipeIndex(k)
+            If PipeEndNode(p, j) = n And PipeElem(p) > 0 Then
+                Call StaticState(ElemMdot(PipeElem(p)), PipeObj(p).Area(diaChangeEnum.diaSolver), NodeP(n), NodeT(n), PStatic, TStatic, Rho, V, Mach, Sonic)
+                Return NodeP(n) - PStatic
+            End If
+        Next k
+        Return 0
+    End Function
+
+    ''' <summary>
+    ''' Speed (a fraction of the curve's) at which pump or compressor station j gives the rise DP
+    ''' (psid) at the flow Mdot (lbm/sec) for the inlet pressure Pa: SpeedSolver for a pump that
+    ''' runs at its entered speed, else by bisection on the curve (its rise growing with speed).
+    ''' </summary>
+    Private Function PumpSpeed(ByVal j As Integer, ByVal Mdot As Double, ByVal Pa As Double, ByVal DP As Double) As Double
+        Dim SLo As Double = 0
+        Dim SHi As Double = 1
+        Dim i As Integer
+        If JctObj(j).JPump.PumpType <> 0 Then Return 0
+        If JctObj(j).JPump.ControlType = 0 Then Return JctObj(j).JPump.SpeedSolver
+        Do While PumpRise(j, Mdot, Pa, SHi) < DP And i < 20
+            SHi = 2 * SHi
+            i += 1
+        Loop
+        For i = 1 To 100
+            Dim SMid As Double = (SLo + SHi) / 2
+            If PumpRise(j, Mdot, Pa, SMid) < DP Then SLo = SMid Else SHi = SMid
+        Next i
+        Return (SLo + SHi) / 2
     End Function
 
     ''' <summary>
@@ -1035,7 +1454,8 @@ Module SolveMod
         For Iter = 1 To MaxIter
             SolverIterations = Iter
 
-            'element flows at the current pressures
+            'element flows at the current pressures, the tee and wye losses from the last flows
+            Call UpdateTeeLosses()
             For e = 1 To NumElems
                 ElemMdot(e) = ElementFlow(e, NodeP(ElemFrom(e)), NodeP(ElemTo(e)), ElemFf(e))
             Next e
@@ -1112,7 +1532,7 @@ Module SolveMod
                 'a pump curve more than 1 percent below its shut-off rise goes at most half way to it
                 '(the curve's slope there would overshoot, and past it the flow has no slope)
                 For e = 1 To NumElems
-                    If ElemKind(e) = 3 AndAlso JctObj(ElemObj(e)).JPump.PumpType = 0 Then
+                    If ElemKind(e) = 3 AndAlso JctObj(ElemObj(e)).JPump.PumpType = 0 AndAlso JctObj(ElemObj(e)).JPump.ControlType = 0 Then
                         Dim StepA As Double = If(NodeEqn(ElemFrom(e)) > 0, dP(NodeEqn(ElemFrom(e))), 0)
                         Dim StepB As Double = If(NodeEqn(ElemTo(e)) > 0, dP(NodeEqn(ElemTo(e))), 0)
                         Dim ShutOff As Double = PumpRise(ElemObj(e), 0, NodeP(ElemFrom(e)))
@@ -1368,13 +1788,15 @@ Module SolveMod
                 .TStagIn = NodeT(n)
                 .PStagOut = NodeP(JctNodeOut(j))
                 .TStagOut = NodeT(JctNodeOut(j))
+                'a junction discharging from its one pipe: its outlet is the pressure it discharges to
+                If JctNodeExit(j) > 0 And JctObj(j).NumberOfPipes = 1 Then .PStagOut = NodeP(JctNodeExit(j))
                 .PStaticIn = .PStagIn
                 .PStaticOut = .PStagOut
                 .TStaticIn = .TStagIn
                 .TStaticOut = .TStagOut
                 .RhoIn = .PStagIn * 144 / (FluidRg * .TStagIn)
                 .K = 0
-                If JctNodeOut(j) <> JctNodeIn(j) Then .K = JunctionLossK(j)
+                If JctNodeOut(j) <> JctNodeIn(j) Or JctNodeExit(j) > 0 Then .K = JunctionLossK(j)
                 'flow balance: net flow leaving the junction into its pipes is the external flow
                 Dim k As Integer
                 Dim MIn As Double = 0, MOut As Double = 0
@@ -1410,6 +1832,7 @@ Module SolveMod
                 .MdotNet = MOut - MIn
                 .MdotThru = Math.Max(MIn, MOut)
             End With
+            If JctObj(j).JctType = JunctionTypeEnum.PUMP Then Call StorePumpResults(j)
             With JctObj(j)
                 .OutputPressureStag = JctResults(j).PStagIn
                 .OutputPressureStatic = JctResults(j).PStaticIn
@@ -1422,6 +1845,43 @@ Module SolveMod
         Next j
 
         Call DetermineLegStatus(True)
+    End Sub
+
+    ''' <summary>
+    ''' Speed, power and overall efficiency of pump or compressor station j from its stored flow
+    ''' and stagnation states. The ideal power is the isentropic one, mdot cp T1 (r^((k-1)/k) - 1)
+    ''' for the compression ratio r; the power is that for an adiabatic compression
+    ''' (ThermalEffType 0), mdot n/(n-1) R T1 (r^((n-1)/n) - 1) for a polytropic one (1, n the
+    ''' polytropic constant), and the ideal power over the efficiency (the efficiency curve of the
+    ''' configuration in use at the flow of one pump at the curve's speed, a percent when above 1,
+    ''' else the nominal efficiency) when it uses the efficiency data (2). The overall efficiency
+    ''' is the ideal power over the power.
+    ''' </summary>
+    Private Sub StorePumpResults(ByVal j As Integer)
+        Dim Pump As CJctPump = JctObj(j).JPump
+        Dim R, Ideal, N, Eff, Flow As Double
+        With JctResults(j)
+            If .PStagIn <= 0 Then Exit Sub
+            R = .PStagOut / .PStagIn
+            .Speed = PumpSpeed(j, .MdotThru, .PStagIn, .PStagOut - .PStagIn)
+            Ideal = .MdotThru * GasCp() * .TStagIn * (R ^ ((FluidGamma - 1) / FluidGamma) - 1)
+            .Power = Ideal
+            N = Pump.PolytropicConstant
+            If Pump.ThermalEffType = 1 And N > 1 Then .Power = .MdotThru * N / (N - 1) * FluidRg * .TStagIn * (R ^ ((N - 1) / N) - 1) / FT_LBF_PER_BTU
+            If Pump.ThermalEffType = 2 Then
+                If Pump.CurrentConfig > 0 And Pump.CurrentConfig <= Pump.NumConfigs AndAlso Pump.PumpConfig(Pump.CurrentConfig).EffCurveFitType = 1 Then
+                    Flow = .MdotThru / Pump.NumberParallelPumps / If(.Speed > 0, .Speed, 1)
+                    If Pump.FlowType = 1 Then Flow = Flow * Convert_from_lbm_s(Pump.FlowUnits) Else Flow = Flow / .RhoIn * Convert_From_CFS(Pump.FlowUnits)
+                    For k As Integer = 0 To Pump.PumpConfig(Pump.CurrentConfig).NumEffCurveFitConsts - 1
+                        Eff += Pump.PumpConfig(Pump.CurrentConfig).EffCurveFitConstant(k) * Flow ^ k
+                    Next k
+                    If Eff > 1 Then Eff = Eff / 100
+                End If
+                If Eff <= 0 Then Eff = Pump.NominalEfficiencyDecimal
+                If Eff > 0 Then .Power = Ideal / Eff
+            End If
+            .Efficiency = If(.Power > 0, Ideal / .Power, 0)
+        End With
     End Sub
 
     ''' <summary>

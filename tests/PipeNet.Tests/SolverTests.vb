@@ -1,0 +1,348 @@
+' The steady solver's junction losses, exits and compressor modes, each set in the junction's own
+' window where it has one and run from Analysis, Run. Hand calculations: isothermal air (R = 53.353
+' ft-lbf/lbm-R, 68 deg. F = 527.67 R, mu = 1.2185E-5 lbm/ft-s) in 0.1 ft smooth pipes (A = 0.0078540
+' ft2) of 50 ft, each pipe by
+'   P1^2 - P2^2 = (mdot/A)^2 R T / gc (f L/D + 2 ln(P1/P2)),  f by Colebrook at Re = mdot D/(A mu),
+' and a junction loss dP = K (mdot/A)^2 / (2 rho1 gc) at the density of its inlet, 20 psia at the inlet
+' and 14.7 psia at the outlet unless said otherwise; the pipes and junction were solved together
+' (bisection on the junction pressure). With no junction loss the flow is 0.12328 lbm/s.
+Public Class SolverTests
+    Implements IDisposable
+
+    Public Sub New()
+        OpenMainWindow()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        CloseMainWindow()
+    End Sub
+
+    ' Assigned pressure 20 psia (J1), pipe 1, the junction J2 of type JType and, with Outlets 1 or
+    ' 2, pipe 2 (and 3) to assigned pressures of 14.7 psia (J3, J4); 50 ft of 0.1 ft pipe each, air
+    ' at 68 deg. F. Returns the index of J2.
+    Private Shared Function BuildJunctionModel(ByVal JType As JunctionTypeEnum, ByVal Outlets As Integer) As Integer
+        Dim Api As New AFTAPI.AFTAPIService
+        Assert.Equal("", Api.AFTAPIAddJctByCoords(JunctionTypeEnum.PRESSURE_KNOWN, 1, 100, 100))
+        Assert.Equal("", Api.AFTAPIAddJctByCoords(JType, 2, 300, 100))
+        Assert.Equal("", Api.AFTAPIAddPipe(1, 1, 2))
+        For k As Integer = 1 To Outlets
+            Assert.Equal("", Api.AFTAPIAddJctByCoords(JunctionTypeEnum.PRESSURE_KNOWN, 2 + k, 300 + 200 * (2 - k), 100 + 200 * (k - 1)))
+            Assert.Equal("", Api.AFTAPIAddPipe(1 + k, 2, 2 + k))
+        Next k
+        AutoConnectAll(False)
+        For Tag As Integer = 1 To 2 + Outlets
+            If Tag = 2 Then Continue For
+            With JctObj(JctIndexFromTag(Tag))
+                .JPresKnown.Pressure = If(Tag = 1, 20.0!, 14.7!)
+                .JPresKnown.PressureUnits = "psia"
+                .JPresKnown.Temperature = 68
+                .JPresKnown.TemperatureUnits = "deg. F"
+                .IsJctDefined(False, False)
+            End With
+        Next Tag
+        For p As Integer = 1 To MaxPipeIndex
+            With PipeObj(p)
+                .LengthUnits = "feet"
+                .AddLengthSegment(50)
+                .IDUnits = "feet"
+                .ID = 0.1
+                .IsPipeDefined(True)
+            End With
+        Next p
+        ReDim SystemData.ProjectFluid(1)
+        SystemData.ProjectFluid(1) = New CFluid
+        SystemData.ProjectFluid(1).FluidName = "air"
+        SystemData.NumberOfProjectFluids = 1
+        SetModelStatus(False, True, False)
+        Return JctIndexFromTag(2)
+    End Function
+
+    ' Opens the property window of junction j from the workspace; Act fills it and presses OK.
+    Private Shared Sub SetInWindow(Of T As Form)(ByVal j As Integer, ByVal Act As Action(Of T))
+        Dialogs.Answer(Of T)(Act)
+        FORMWorkspace.WorkspaceJctIndex = j
+        OpenSpecWindow()
+        Assert.Empty(Dialogs.Messages)
+    End Sub
+
+    ' Screen, user K 5 (its K factor option). Hand: mdot = 0.10843 lbm/s (Re 113300, f 0.01753),
+    ' junction 18.108 -> 16.998 psia: rho1 = 18.108 x 144 / (53.353 x 527.67) = 0.09262 lbm/ft3,
+    ' dP = 5 x (0.10843/0.007854)^2 / (2 x 0.09262 x 32.174) / 144 = 5 x 0.2221 = 1.110 psid.
+    <Fact>
+    Public Sub ScreenKFromItsWindowTakesItsLoss()
+        Dim j As Integer = BuildJunctionModel(JunctionTypeEnum.SCREEN_LOSS, 1)
+        SetInWindow(Of ScreenForm)(j, Sub(f)
+                                          f.OPT_ScreenType_User.Checked = True
+                                          f.OPT_Loss_KConstant.Checked = True
+                                          f.TXT_Loss.Text = "5"
+                                          f.BTN_OK.PerformClick()
+                                      End Sub)
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(PipeResults(1).Mdot, 0.10843 * 0.999, 0.10843 * 1.001)
+        Assert.InRange(JctResults(j).PStagIn - JctResults(j).PStagOut, 1.11 * 0.999, 1.11 * 1.001)
+    End Sub
+
+    ' Heat exchanger, K 5 on its window's K option (LossType 1, which its class also reads as the
+    ' K): the same loss as the screen's, 0.10843 lbm/s.
+    <Fact>
+    Public Sub HeatExchangerKFromItsWindowIsDefinedAndTaken()
+        Dim j As Integer = BuildJunctionModel(JunctionTypeEnum.HEAT_EXCH, 1)
+        SetInWindow(Of HexForm)(j, Sub(f)
+                                       f.OPT_Loss_KConstant.Checked = True
+                                       f.TXT_Loss.Text = "5"
+                                       f.TXT_Thermal_HeatFlowIn.Text = "0"
+                                       f.CMB_ThermalUnits_HeatFlowIn.SelectedIndex = 0
+                                       f.BTN_OK.PerformClick()
+                                   End Sub)
+        Assert.True(JctObj(j).IsJctDefined(False, False))
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(PipeResults(1).Mdot, 0.10843 * 0.999, 0.10843 * 1.001)
+    End Sub
+
+    ' Orifice, Cd 0.6 for a flow area of half the pipe's (0.0039270 ft2): K = (1 - 0.5)(1 - 0.5^2)
+    ' / (0.6^2 x 0.5^2) = 4.1667 (K_Orifice_From_Cd). Hand: mdot = 0.11049 lbm/s (Re 115450, f
+    ' 0.01746), junction at 18.038 psia.
+    <Fact>
+    Public Sub OrificeCdFromItsWindowTakesItsLoss()
+        Dim j As Integer = BuildJunctionModel(JunctionTypeEnum.ORIFICE, 1)
+        SetInWindow(Of OrificeForm)(j, Sub(f)
+                                           f.OPT_OrificeType_User.Checked = True
+                                           f.OPT_Loss_Cd.Checked = True
+                                           f.TXT_Loss.Text = "0.6"
+                                           f.OPT_FlowAreaType_Area.Checked = True
+                                           f.TXT_FlowArea.Text = "0.00392699"
+                                           f.CMB_FlowAreaUnits.Text = "feet2"
+                                           f.BTN_OK.PerformClick()
+                                       End Sub)
+        Assert.Equal(0, JctObj(j).JOrifice.LossType)
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(PipeResults(1).Mdot, 0.11049 * 0.999, 0.11049 * 1.001)
+        Assert.InRange(JctResults(j).PStagIn, 18.038 - 0.002, 18.038 + 0.002)
+    End Sub
+
+    ' General component, resistance curve dP = 100 mdot^2 (psid, lbm/sec: constant c of its
+    ' window's curve grid). Hand: mdot = 0.10772 lbm/s (Re 112560, f 0.01755), dP = 100 x 0.10772^2
+    ' = 1.1604 psid, junction inlet 18.132 psia.
+    <Fact>
+    Public Sub GeneralComponentCurveFromItsWindowTakesItsLoss()
+        Dim j As Integer = BuildJunctionModel(JunctionTypeEnum.GENCOMP, 1)
+        SetInWindow(Of GeneralComponentForm)(j, Sub(f)
+                                                    f.OPT_Loss_ResistanceCurve.Checked = True
+                                                    Dim Grid = f.GRD_Constants
+                                                    For r As Integer = 0 To Grid.Rows - 1
+                                                        If CInt(Grid.get_RowData(r)) = GridDataType.GridDataTypeLossConstants + 2 Then
+                                                            Grid.StartEditing(r, 1)
+                                                            Grid.Editor.Text = "100"
+                                                            Grid.FinishEditing(True)
+                                                        End If
+                                                    Next r
+                                                    f.BTN_OK.PerformClick()
+                                                End Sub)
+        With JctObj(j).JGenComp
+            Assert.Equal(3, .LossType)
+            Assert.Equal("lbm/sec", .FlowUnits)
+            Assert.Equal("psid", .PressureUnits)
+        End With
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(PipeResults(1).Mdot, 0.10772 * 0.999, 0.10772 * 1.001)
+        Assert.InRange(JctResults(j).PStagIn - JctResults(j).PStagOut, 1.1604 * 0.998, 1.1604 * 1.002)
+    End Sub
+
+    ' Sharp 90 degree tee, detailed loss: pipe 1 (a) in, run pipe 2 (b) and branch pipe 3 (c) out to
+    ' 14.7 psia. Losses referenced to the common leg's dynamic pressure q = mdot1^2/(2 rho A^2 gc):
+    ' branch K = A'(1 + x^2) with A' = 1 - 0.6 x, run K = tau x^2 with tau = 2(2x - 1) (x = branch
+    ' over common flow, equal areas). Hand (iterated on x): tee at 16.176 psia, q = 0.4977 psid,
+    ' x = 0.44796, K branch 0.8780, K run -0.04177; mdot1 0.15341, run 0.08469, branch 0.06872 lbm/s.
+    <Fact>
+    Public Sub TeeFromItsWindowSplitsWithItsBranchAndRunLosses()
+        Dim j As Integer = BuildJunctionModel(JunctionTypeEnum.TEE_AND_WYE, 2)
+        SetInWindow(Of TeeWyeForm)(j, Sub(f)
+                                          f.OPT_LossType_Detailed.Checked = True
+                                          f.OPT_Type_Sharp.Checked = True
+                                          f.TXT_Angle.Text = "90"
+                                          f.BTN_OK.PerformClick()
+                                      End Sub)
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(PipeResults(1).Mdot, 0.15341 * 0.999, 0.15341 * 1.001)
+        Assert.InRange(PipeResults(2).Mdot, 0.08469 * 0.999, 0.08469 * 1.001)
+        Assert.InRange(PipeResults(3).Mdot, 0.06872 * 0.999, 0.06872 * 1.001)
+    End Sub
+
+    ' Internal relief valve, K 5 (LossType 1), set 15 psia: open, its inlet at 18.108 psia is above
+    ' the set pressure, so it takes the K 5 loss, 0.10843 lbm/s. Set 25 psia: closed, no flow, the
+    ' inlet side at 20 and the outlet side at 14.7 psia. (The relief valve window's pages hold no
+    ' controls, so the data are set as its OK leaves them.)
+    <Fact>
+    Public Sub ReliefValveOpensAboveItsSetPressureAndClosesBelow()
+        Dim j As Integer = BuildJunctionModel(JunctionTypeEnum.RELIEF_VALVE, 1)
+        With JctObj(j).JReliefValve
+            .ValveType = 1
+            .LossType = 1
+            .LossValueUser = 5
+            .CrackPressureType = 1
+            .CrackPressure = 15
+            .CrackPressureUnits = "psia"
+        End With
+        Assert.True(JctObj(j).IsJctDefined(False, False))
+        SetModelStatus(False, True, False)
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(PipeResults(1).Mdot, 0.10843 * 0.999, 0.10843 * 1.001)
+
+        JctObj(j).JReliefValve.CrackPressure = 25
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(PipeResults(1).Mdot, -0.0000000001, 0.0000000001)
+        Assert.InRange(JctResults(j).PStagIn, 19.999, 20.001)
+        Assert.InRange(JctResults(j).PStagOut, 14.699, 14.701)
+    End Sub
+
+    ' Spray nozzle on one pipe, Cd 0.6 of a 0.0039270 ft2 flow area (CdA 0.0023562 ft2), exit
+    ' 14.7 psia: mdot = CdA (2 rho1 gc dP)^0.5, K = (0.007854/0.0023562)^2 = 11.111 on the pipe.
+    ' Hand: mdot = 0.11895 lbm/s (Re 124290, f 0.01720), spray inlet at 17.732 psia.
+    <Fact>
+    Public Sub SprayDischargesToItsExitPressure()
+        Dim j As Integer = BuildJunctionModel(JunctionTypeEnum.SPRAY, 0)
+        SetInWindow(Of SprayForm)(j, Sub(f)
+                                         f.OPT_Geometry_SprayNozzle.Checked = True
+                                         f.OPT_Loss_CdSpray.Checked = True
+                                         f.TXT_Loss.Text = "0.6"
+                                         f.TXT_FlowArea.Text = "0.00392699"
+                                         f.CMB_FlowAreaUnits.Text = "feet2"
+                                         f.TXT_BackPressure.Text = "14.7"
+                                         f.CMB_BackPressureUnits.Text = "psia"
+                                         f.BTN_OK.PerformClick()
+                                     End Sub)
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(PipeResults(1).Mdot, 0.11895 * 0.999, 0.11895 * 1.001)
+        Assert.InRange(JctResults(j).PStagIn, 17.732 - 0.002, 17.732 + 0.002)
+        Assert.InRange(JctResults(j).PStagOut, 14.699, 14.701)
+    End Sub
+
+    ' Two compressors in parallel, each rising 3 - 100 q^2 psid (q lbm/sec) at its curve's speed,
+    ' their speed controlled to hold the discharge at 17 psia stagnation; inlet 14.7 psia, outlet 16
+    ' psia. Hand: pipe 2 from 17 to 16 psia carries 0.070452 lbm/s (Re 73620, f 0.01920); pipe 1
+    ' then drops 14.7 to 13.5254 psia, so the rise is 3.4746 psid at q = 0.035226 for each: by the
+    ' affinity laws 3.4746 = s^2 (3 - 100 (q/s)^2) = 3 s^2 - 0.12409, s = 1.0952 (109.52 %). Power
+    ' (adiabatic): mdot cp T1 (r^(0.4/1.4) - 1) with cp = 0.23995 Btu/lbm-R, r = 17/13.5254 =
+    ' 1.25690: 0.070452 x 0.23995 x 527.67 x 0.067568 = 0.60224 Btu/s = 0.8519 hp, efficiency 100 %.
+    <Fact>
+    Public Sub ControlledCompressorsInParallelHoldTheirDischargePressure()
+        Dim j As Integer = BuildJunctionModel(JunctionTypeEnum.PUMP, 1)
+        With JctObj(JctIndexFromTag(1)).JPresKnown
+            .Pressure = 14.7
+        End With
+        With JctObj(JctIndexFromTag(3)).JPresKnown
+            .Pressure = 16
+        End With
+        ' What the compressor window's OK leaves for this curve, speed control and station.
+        With JctObj(j).JPump
+            .PumpType = 0
+            .Speed = 1
+            .AddPumpConfig()
+            .CurrentConfig = 1
+            .FlowType = 1
+            .FlowUnits = "lbm/sec"
+            .PressureType = 1
+            .PressureUnits = "psid"
+            .PumpConfig(1).CurveFitConstant(0) = 3
+            .PumpConfig(1).CurveFitConstant(2) = -100
+            .NumPumps = 2
+            .ControlPressureStagnation = 0
+            .ControlType = 4
+            .ControlValue = 17
+            .ControlUnits = "psia"
+            .ControlIfExceeded = 0
+        End With
+        Assert.True(JctObj(j).IsJctDefined(False, False))
+        SetModelStatus(False, True, False)
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.True(SolverConverged, SolverMessage)
+        Dim Speed(), Power(), Eff() As Double
+        GetPumpSumOutputVars(1, {0, j}, Speed, pumpsumOutputEnum.pumpsumSpeed, "Percent")
+        GetPumpSumOutputVars(1, {0, j}, Power, pumpsumOutputEnum.pumpsumOverallPower, "hp")
+        GetPumpSumOutputVars(1, {0, j}, Eff, pumpsumOutputEnum.pumpsumOverallEff, "Percent")
+        Assert.InRange(PipeResults(2).Mdot, 0.070452 * 0.999, 0.070452 * 1.001)
+        Assert.InRange(JctResults(j).PStagOut, 16.999, 17.001)
+        Assert.InRange(Speed(1), 109.52 - 0.05, 109.52 + 0.05)
+        Assert.InRange(Power(1), 0.8519 * 0.995, 0.8519 * 1.005)
+        Assert.InRange(Eff(1), 99.999, 100.001)
+    End Sub
+
+    ' A constant pressure drop control valve set to 2 psid holds that drop. Hand: pipe 1 from 20 to
+    ' 18.530 psia and pipe 2 from 16.530 to 14.7 psia carry the same 0.095075 lbm/s (Re 99350, f
+    ' 0.01801).
+    <Fact>
+    Public Sub PressureDropControlValveHoldsItsDrop()
+        Dim j As Integer = BuildJunctionModel(JunctionTypeEnum.CONTROL_VALVE, 1)
+        ' What the control valve window's OK leaves for a PDCV of 2 psid with no loss.
+        With JctObj(j).JControlValve
+            .ValveType = 3
+            .ControlType = 1
+            .ControlValue = 2
+            .ControlUnits = "psid"
+            .Stagnation = 0
+            .LossType = -1
+        End With
+        Assert.True(JctObj(j).IsJctDefined(False, False))
+        SetModelStatus(False, True, False)
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(PipeResults(1).Mdot, 0.095075 * 0.999, 0.095075 * 1.001)
+        Assert.InRange(JctResults(j).PStagIn - JctResults(j).PStagOut, 1.999, 2.001)
+    End Sub
+
+    ' The Model Data window's Assigned Pressure page lists each such junction's pressure and
+    ' temperature beside its elevation and initial pressure.
+    <Fact>
+    Public Sub ModelDataShowsTheAssignedPressures()
+        BuildTwoPressureModel()
+        With JctObj(JctIndexFromTag(1))
+            .JPresKnown.Pressure = 25
+            .Elevation = 14.7
+            .ElevationUnits = "feet"
+            .InitialPressure = 15.2
+            .InitialPressureUnits = "psia"
+        End With
+        WorkspaceChangeFlag = True
+        FORMInput.RefreshForm()
+
+        Dim Grid As InputForm.JunctionInputGrid = FORMInput.GRDLST_JunctionInput(0)
+        Dim Header, Row As New List(Of String)
+        For c As Integer = 0 To Grid.Cols - 1
+            Header.Add(Grid.get_TextMatrix(0, c).Replace(vbCrLf, " "))
+            Row.Add(Grid.get_TextMatrix(1, c))
+        Next c
+        Assert.Equal("25", Row(Header.IndexOf("Pressure")))
+        Assert.Equal("psia", Row(Header.IndexOf("Pressure Units")))
+        Assert.Equal("68", Row(Header.IndexOf("Temperature")))
+        Assert.Equal("14.7", Row(Header.IndexOf("Elevation")))
+        Assert.Equal("15.20", Row(Header.IndexOf("Initial Pressure")))
+    End Sub
+
+End Class
