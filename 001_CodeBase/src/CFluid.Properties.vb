@@ -506,6 +506,10 @@ Partial Public Class CFluid
     Return GetPropertyValue(fluidPropertyTypeEnum.fluidPropertyViscosity, Temperature, LimitToRange)
   End Function
 
+  Public Function GetSpecificHeatValue(ByVal Temperature As Double, Optional ByVal LimitToRange As Boolean = False) As Double
+    Return GetPropertyValue(fluidPropertyTypeEnum.fluidPropertySpecificHeat, Temperature, LimitToRange)
+  End Function
+
   Public Function GetVaporPressureValue(ByVal Temperature As Double, Optional ByVal LimitToRange As Boolean = False) As Double
     Return GetPropertyValue(fluidPropertyTypeEnum.fluidPropertyVaporPressure, Temperature, LimitToRange)
   End Function

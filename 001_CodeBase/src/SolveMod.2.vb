@@ -125,9 +125,9 @@ Partial Module SolveMod
                 Case PipeOutputParameters.OUT_PIPE_RHO_IN : Kind = ValueKindEnum.kDensity : Return .Rho1
                 Case PipeOutputParameters.OUT_PIPE_RHO_OUT : Kind = ValueKindEnum.kDensity : Return .Rho2
                 Case PipeOutputParameters.OUT_PIPE_RHO_AVG : Kind = ValueKindEnum.kDensity : Return (.Rho1 + .Rho2) / 2
-                Case PipeOutputParameters.OUT_PIPE_RHO_O_IN : Kind = ValueKindEnum.kDensity : Return SafeDiv(.PStag1 * 144, FluidRg * .TStag1)
-                Case PipeOutputParameters.OUT_PIPE_RHO_O_OUT : Kind = ValueKindEnum.kDensity : Return SafeDiv(.PStag2 * 144, FluidRg * .TStag2)
-                Case PipeOutputParameters.OUT_PIPE_RHO_O_AVG : Kind = ValueKindEnum.kDensity : Return SafeDiv((.PStag1 + .PStag2) * 72, FluidRg * .TStag1)
+                Case PipeOutputParameters.OUT_PIPE_RHO_O_IN : Kind = ValueKindEnum.kDensity : Return FluidDensity(.PStag1, .TStag1)
+                Case PipeOutputParameters.OUT_PIPE_RHO_O_OUT : Kind = ValueKindEnum.kDensity : Return FluidDensity(.PStag2, .TStag2)
+                Case PipeOutputParameters.OUT_PIPE_RHO_O_AVG : Kind = ValueKindEnum.kDensity : Return FluidDensity((.PStag1 + .PStag2) / 2, .TStag1)
                 Case PipeOutputParameters.OUT_PIPE_MU_IN, PipeOutputParameters.OUT_PIPE_MU_OUT, PipeOutputParameters.OUT_PIPE_MU_AVG : Kind = ValueKindEnum.kViscosity : Return .Mu
                 Case PipeOutputParameters.OUT_PIPE_CP_IN, PipeOutputParameters.OUT_PIPE_CP_OUT, PipeOutputParameters.OUT_PIPE_CP_AVG : Return Cp
                 Case PipeOutputParameters.OUT_PIPE_A_IN : Kind = ValueKindEnum.kVelocity : Return .Sonic1
@@ -467,13 +467,13 @@ Partial Module SolveMod
     ''' <summary>
     ''' Static density (lbm/ft3) at Station of a pipe (1 inlet, 2 outlet) from the last solution.
     ''' A static pressure in psia above -1E+20 gives the density at that pressure and the
-    ''' station's static temperature instead (ideal gas).
+    ''' station's static temperature instead.
     ''' </summary>
     Public Function DensityStaticInPipe(ByVal PipeIndex As Integer, ByVal Station As Integer, Optional ByVal StaticPressure As Double = -1.0E+20) As Double
         If PipeIndex < 1 Or PipeIndex > PipeResults.GetUpperBound(0) Then Return 0
         With PipeResults(PipeIndex)
             If StaticPressure > -1.0E+20 And FluidRg > 0 Then
-                Return StaticPressure * 144.0 / (FluidRg * If(Station = 1, .TStatic1, .TStatic2))
+                Return FluidDensity(StaticPressure, If(Station = 1, .TStatic1, .TStatic2))
             End If
             Return If(Station = 1, .Rho1, .Rho2)
         End With

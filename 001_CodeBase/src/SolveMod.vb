@@ -142,11 +142,23 @@ Module SolveMod
     Public SolverMaxRelPressureChange As Double
     Public SolverMaxRelFlowImbalance As Double
 
-    'Fluid model (ideal gas) used by the solver
-    Friend FluidRg As Double 'ft-lbf/lbm-R
+    'Fluid model used by the solver (SetupFluidModel)
+    Private Enum FluidSourceEnum
+        IdealGas = 0
+        Database = 1
+        Steam = 2
+        Chempak = 3
+    End Enum
+    Private FluidSource As FluidSourceEnum
+    Private FluidData As CFluid
+    Friend FluidRg As Double 'ft-lbf/lbm-R, of the ideal gas
     Private FluidGamma As Double
+    Private FluidCp As Double 'Btu/lbm-R
     Private FluidMuRef As Double 'Sutherland reference viscosity, Pa-s
     Private FluidSutherlandS As Double 'K
+    Private FluidTc, FluidPc As Double 'deg. R, psia
+    Private FluidLastP, FluidLastT As Double
+    Private FluidLast(4) As Double 'density, viscosity, specific heat and its ratio at FluidLastP and FluidLastT
 
     'Network
     Private NumNodes As Integer
@@ -413,22 +425,47 @@ Module SolveMod
     End Sub
 
     ''' <summary>
-    ''' Ideal-gas model of the working fluid: gas constant from the molecular weight of the first
-    ''' project fluid, ratio of specific heats from the system properties (user value when given),
-    ''' viscosity by Sutherland's law.
+    ''' The working fluid, the first project fluid as the system properties chose it: the ASME steam
+    ''' tables (IAPWS-IF97); a Chempak fluid, whose licence must have been granted; or a fluid
+    ''' database fluid, a gas of its molecular weight by the chosen state model (ideal gas, constant
+    ''' Z, Redlich-Kwong or the three-parameter generalized virial form on its critical constants),
+    ''' with its viscosity and specific heat curves. A fluid without data is air (nitrogen by name).
+    ''' The specific heat and its ratio (the user's ratio when given) are those at the mean state of
+    ''' the known-pressure junctions.
     ''' </summary>
     Private Sub SetupFluidModel()
-        Dim MW As Double
+        Dim MW, PRef, TRef, Rho, Mu As Double
         Dim FluidName As String = ""
+        Dim j, NumRef As Integer
 
         MW = 0
+        FluidData = Nothing
+        FluidLastP = -1
         If SystemData.NumberOfProjectFluids >= 1 Then
             Try
-                MW = SystemData.ProjectFluid(1).MolecularWeight
-                FluidName = SystemData.ProjectFluid(1).FluidName
+                FluidData = SystemData.ProjectFluid(1)
+                MW = FluidData.MolecularWeight
+                FluidName = FluidData.FluidName
             Catch ex As Exception
                 MW = 0
             End Try
+        End If
+        FluidSource = If(MW > 0, FluidSourceEnum.Database, FluidSourceEnum.IdealGas)
+        If SystemData.DatabaseSource = DatabaseSourceEnum.SteamTables Then
+            FluidSource = FluidSourceEnum.Steam
+            MW = 18.015268 'IAPWS-IF97: R = 0.461526 kJ/kg-K
+        ElseIf SystemData.DatabaseSource = DatabaseSourceEnum.ChempakDatabase AndAlso FluidData IsNot Nothing AndAlso FluidData.CPFluidIR > 0 Then
+            If ChempakStatus <> 1 Then Throw New ApplicationException("The model's fluid is from the Chempak fluid database, for which no valid license was found." & vbCrLf & "You will not be able to run the model until a valid license is found.")
+            FluidSource = FluidSourceEnum.Chempak
+            CPWCOMP.DataPath = PathObj(9).CurrentPath & "\"
+            CPWCOMP.CP_Setup()
+            CPWCOMP.AFTInitialize(FluidData.CPFluidIR, FluidData.CPFluidIR >= 600 And FluidData.CPFluidIR <= 755)
+            MW = CPWCOMP.AFTGetPropertyResults(29)
+        ElseIf FluidSource = FluidSourceEnum.Database Then
+            With FluidData
+                FluidTc = If(UnitsExist(.TcUnits), ConvertTemperature(.TC, .TcUnits, "deg. R"), 0)
+                FluidPc = If(UnitsExist(.PcUnits), ConvertPressure(.PC, .PcUnits, "psia", -1), 0)
+            End With
         End If
         If InStr(FluidName, "nitrogen", CompareMethod.Text) > 0 Then
             If MW <= 0 Then MW = 28.0134
@@ -442,23 +479,117 @@ Module SolveMod
         End If
         FluidRg = R_UNIVERSAL / MW
 
-        If SystemData.GammaUser > 1 Then
-            FluidGamma = SystemData.GammaUser
-        Else
-            FluidGamma = 1.4
-        End If
+        PRef = 0 : TRef = 0 : NumRef = 0
+        For j = 1 To MaxJctIndex
+            If JctObj(j) Is Nothing Then Continue For
+            If JctObj(j).JctType = JunctionTypeEnum.TANK Then
+                PRef += JctObj(j).JTank.SurfacePressureSolver : TRef += JctObj(j).JTank.TemperatureSolver : NumRef += 1
+            ElseIf JctObj(j).JctType = JunctionTypeEnum.PRESSURE_KNOWN Then
+                PRef += JctObj(j).JPresKnown.PressureSolver : TRef += JctObj(j).JPresKnown.TemperatureSolver : NumRef += 1
+            End If
+        Next j
+        If NumRef = 0 Or TRef <= 0 Then NumRef = 1 : PRef = 14.696 : TRef = 527.67
+        Call FluidState(PRef / NumRef, TRef / NumRef, Rho, Mu, FluidCp, FluidGamma)
+        If SystemData.GammaUser > 1 Then FluidGamma = SystemData.GammaUser
     End Sub
 
-    ''' <summary>Dynamic viscosity in lbm/ft-sec at a temperature in deg. R.</summary>
-    Private Function GasViscosity(ByVal TdegR As Double) As Double
-        Dim TK As Double = TdegR / 1.8
-        If TK <= 0 Then TK = 288.15
-        Return FluidMuRef * (TK / 273.15) ^ 1.5 * (273.15 + FluidSutherlandS) / (TK + FluidSutherlandS) * 0.671969
+    ''' <summary>
+    ''' Density (lbm/ft3), viscosity (lbm/ft-sec), specific heat (Btu/lbm-R) and ratio of specific
+    ''' heats of the working fluid at P (psia) and T (deg. R), from the source SetupFluidModel chose.
+    ''' A gas without a specific heat curve has a ratio of 1.4; one without a viscosity curve
+    ''' Sutherland's viscosity.
+    ''' </summary>
+    Private Sub FluidState(ByVal P As Double, ByVal T As Double, ByRef Rho As Double, ByRef Mu As Double, ByRef Cp As Double, ByRef Gamma As Double)
+        Dim Modes() As Integer = {0, 4, 13, 14, 17}
+        Dim Res(4) As Double
+        Dim ErrNum, Phase As Integer
+
+        If P <> FluidLastP Or T <> FluidLastT Then
+            Select Case FluidSource
+                Case FluidSourceEnum.Steam
+                    ASMEMod97.CalcASME97Props(1, P, "", 2, T, "", 4, Modes, Res, FLUID.allowphaseEnum.allowphaseVaporOnly, ErrNum)
+                    If ErrNum <> 0 Then Throw New ApplicationException("The steam tables give no properties at " & P.ToString("0.####") & " psia and " & (T - 459.67).ToString("0.##") & " deg. F (error " & ErrNum & ").")
+                Case FluidSourceEnum.Chempak
+                    CPWCOMP.Var1Calc(CSng(P), CSng(T), 0)
+                    Phase = CInt(CPWCOMP.AFTGetPropertyResults(11))
+                    Res(1) = CPWCOMP.AFTGetPropertyResults(4, Phase)
+                    Res(2) = CPWCOMP.AFTGetPropertyResults(13, Phase)
+                    Res(3) = CPWCOMP.AFTGetPropertyResults(14, Phase)
+                    Res(4) = Res(3) / CPWCOMP.AFTGetPropertyResults(15, Phase)
+                Case Else
+                    Res(1) = P * 144 / (GasZ(P, T) * FluidRg * T)
+                    Res(4) = 1.4
+                    If FluidSource = FluidSourceEnum.Database Then
+                        With FluidData
+                            Dim TFluid As Double = ConvertTemperature(CSng(T), "deg. R", .TemperatureUnits)
+                            If .NumCurveFitConsts(fluidPropertyTypeEnum.fluidPropertyViscosity) > 0 Then Res(2) = .GetViscosityValue(TFluid) * Convert_To_lbm_p_sec_ft(.ViscosityUnits)
+                            If .NumCurveFitConsts(fluidPropertyTypeEnum.fluidPropertySpecificHeat) > 0 Then Res(3) = .GetSpecificHeatValue(TFluid) * Convert_To_Btu_p_lbm_R(.SpecificHeatUnits)
+                        End With
+                    End If
+                    If Res(2) <= 0 Then
+                        Dim TK As Double = T / 1.8
+                        If TK <= 0 Then TK = 288.15
+                        Res(2) = FluidMuRef * (TK / 273.15) ^ 1.5 * (273.15 + FluidSutherlandS) / (TK + FluidSutherlandS) * 0.671969
+                    End If
+                    If Res(3) > FluidRg / FT_LBF_PER_BTU Then Res(4) = Res(3) / (Res(3) - FluidRg / FT_LBF_PER_BTU) Else Res(3) = Res(4) * FluidRg / (Res(4) - 1) / FT_LBF_PER_BTU
+            End Select
+            FluidLastP = P : FluidLastT = T
+            FluidLast = Res
+        End If
+        Rho = FluidLast(1) : Mu = FluidLast(2) : Cp = FluidLast(3) : Gamma = FluidLast(4)
+    End Sub
+
+    ''' <summary>
+    ''' Compressibility factor of a fluid database gas at P (psia) and T (deg. R) by the state model
+    ''' of the system properties: the user's constant Z; Redlich-Kwong, the vapour root of
+    ''' Z^3 - Z^2 + (A - B - B^2) Z - A B = 0 with A = 0.42748 Pr/Tr^2.5 and B = 0.08664 Pr/Tr; the
+    ''' three-parameter generalized virial form Z = 1 + (B0 + w B1) Pr/Tr with B0 = 0.083 - 0.422/Tr^1.6
+    ''' and B1 = 0.139 - 0.172/Tr^4.2 (Pitzer, Abbott); 1 for the ideal gas and for a fluid without
+    ''' critical constants.
+    ''' </summary>
+    Private Function GasZ(ByVal P As Double, ByVal T As Double) As Double
+        Dim Z, A, B, F, Tr, Pr As Double
+        Dim i As Integer
+
+        If FluidSource <> FluidSourceEnum.Database Then Return 1
+        If SystemData.StateModel = StateModelEnum.StateModelZConstant And SystemData.CompressibilityFactorUser > 0 Then Return SystemData.CompressibilityFactorUser
+        If FluidTc <= 0 Or FluidPc <= 0 Then Return 1
+        Tr = T / FluidTc
+        Pr = P / FluidPc
+        Select Case SystemData.StateModel
+            Case StateModelEnum.StateModelRedlichKwong
+                A = 0.42748 * Pr / Tr ^ 2.5
+                B = 0.08664 * Pr / Tr
+                Z = 1
+                For i = 1 To 50
+                    F = ((Z - 1) * Z + A - B - B * B) * Z - A * B
+                    Z -= F / ((3 * Z - 2) * Z + A - B - B * B)
+                    If Math.Abs(F) < 0.000000000001 Then Exit For
+                Next i
+                Return Z
+            Case StateModelEnum.StateModelThreeParameter
+                Return 1 + (0.083 - 0.422 / Tr ^ 1.6 + FluidData.AcentricFactor * (0.139 - 0.172 / Tr ^ 4.2)) * Pr / Tr
+        End Select
+        Return 1
+    End Function
+
+    ''' <summary>Density of the working fluid (lbm/ft3) at P (psia) and T (deg. R).</summary>
+    Private Function FluidDensity(ByVal P As Double, ByVal T As Double) As Double
+        Dim Rho, Mu, Cp, Gamma As Double
+        Call FluidState(P, T, Rho, Mu, Cp, Gamma)
+        Return Rho
+    End Function
+
+    ''' <summary>Dynamic viscosity in lbm/ft-sec at a temperature in deg. R and a pressure in psia.</summary>
+    Private Function GasViscosity(ByVal TdegR As Double, ByVal P As Double) As Double
+        Dim Rho, Mu, Cp, Gamma As Double
+        Call FluidState(P, TdegR, Rho, Mu, Cp, Gamma)
+        Return Mu
     End Function
 
     ''' <summary>Constant-pressure specific heat, Btu/lbm-R.</summary>
     Friend Function GasCp() As Double
-        Return FluidGamma * FluidRg / (FluidGamma - 1) / FT_LBF_PER_BTU
+        Return FluidCp
     End Function
 
     ''' <summary>
@@ -807,8 +938,9 @@ Module SolveMod
     ''' Mass flow (lbm/sec, positive from ElemFrom to ElemTo) through element e for the end
     ''' pressures Pa and Pb (psia). Pipes follow isothermal compressible flow with friction,
     ''' fittings, acceleration and the weight of the gas:
-    '''   Pa^2 - Pb^2 - 2 Pm^2 dz/(R T) = (G^2 R T / gc) (f L/D + K + 2 ln(Pup/Pdown)),  G = mdot / A
-    ''' with the friction factor iterated on the Reynolds number. A junction loss uses
+    '''   Pa^2 - Pb^2 - 2 Pm^2 dz/(Z R T) = (G^2 Z R T / gc) (f L/D + K + 2 ln(Pup/Pdown)),  G = mdot / A
+    ''' with Z R T = Pm / rho of the fluid at the mean pressure Pm and the upstream temperature, and
+    ''' the friction factor iterated on the Reynolds number. A junction loss uses
     ''' dP = K G^2 / (2 rho_up gc); a pump gives its flow by PumpFlow, a control valve by
     ''' ControlValveFlow from the flow of its fully open loss (a steep line when it has none).
     ''' </summary>
@@ -829,11 +961,11 @@ Module SolveMod
                 If ElemKind(e) = 4 Then Mdot = CV_CONDUCTANCE * (Pa - Pb)
             ElseIf PaF >= PbF Then
                 Tup = NodeT(ElemFrom(e))
-                RhoUp = PaF / (FluidRg * Tup)
+                RhoUp = FluidDensity(PaF / 144, Tup)
                 Mdot = A * Math.Sqrt(2 * RhoUp * GC * (PaF - PbF) / ElemK(e))
             Else
                 Tup = NodeT(ElemTo(e))
-                RhoUp = PbF / (FluidRg * Tup)
+                RhoUp = FluidDensity(PbF / 144, Tup)
                 Mdot = -A * Math.Sqrt(2 * RhoUp * GC * (PbF - PaF) / ElemK(e))
             End If
             If ElemKind(e) = 4 Then Return ControlValveFlow(e, Pa, Pb, Mdot)
@@ -854,12 +986,12 @@ Module SolveMod
         Else
             Tup = NodeT(ElemTo(e))
         End If
-        S = PaF * PaF - PbF * PbF - 2 * PmF * PmF * Dz / (FluidRg * Tup)
+        S = PaF * PaF - PbF * PbF - 2 * PmF * Dz * FluidDensity(PmF / 144, Tup)
         Sgn = Math.Sign(S)
         If Sgn = 0 Then
             Return 0
         End If
-        Mu = GasViscosity(Tup)
+        Mu = GasViscosity(Tup, PmF / 144)
 
         If Ff <= 0 Then Ff = 0.02
         Mdot = 0
@@ -872,7 +1004,7 @@ Module SolveMod
             End If
             If Den < 0.000001 Then Den = 0.000001
             MdotOld = Mdot
-            Mdot = A * Math.Sqrt(Math.Abs(S) * GC / (FluidRg * Tup * Den))
+            Mdot = A * Math.Sqrt(Math.Abs(S) * GC * FluidDensity(PmF / 144, Tup) / (PmF * Den))
             Re = Mdot * D / (A * Mu)
             Ff = FrictionFactor(Re, Eps / D)
             If Iter > 1 AndAlso Math.Abs(Mdot - MdotOld) <= 0.0000000001 + 0.00000001 * Mdot Then Exit For
@@ -989,7 +1121,7 @@ Module SolveMod
     ''' inlet pressure Pa (psia).
     ''' </summary>
     Private Function JctInletDensity(ByVal j As Integer, ByVal Pa As Double) As Double
-        Return Math.Max(Pa, 0.0001) * 144 / (FluidRg * NodeT(JctNodeIn(j)))
+        Return FluidDensity(Math.Max(Pa, 0.0001), NodeT(JctNodeIn(j)))
     End Function
 
     ''' <summary>
@@ -1318,7 +1450,7 @@ Module SolveMod
                 Dim A As Double = PipeObj(p).Area(diaChangeEnum.diaSolver)
                 Call StaticState(.Mdot, A, .PStag1, .TStag1, .PStatic1, .TStatic1, .Rho1, .Vel1, .Mach1, .Sonic1)
                 Call StaticState(.Mdot, A, .PStag2, .TStag2, .PStatic2, .TStatic2, .Rho2, .Vel2, .Mach2, .Sonic2)
-                .Mu = GasViscosity(.TStag1)
+                .Mu = GasViscosity(.TStag1, (.PStag1 + .PStag2) / 2)
                 Dim D As Double = PipeObj(p).IDFeet(diaChangeEnum.diaSolver)
                 If A > 0 And .Mu > 0 Then .Re = Math.Abs(.Mdot) * D / (A * .Mu)
                 If .Mdot = 0 Then .Ff = 0
@@ -1355,8 +1487,8 @@ Module SolveMod
                 .OutputRg(2) = FluidRg
                 .OutputGamma(1) = FluidGamma
                 .OutputGamma(2) = FluidGamma
-                .OutputZ(1) = 1
-                .OutputZ(2) = 1
+                .OutputZ(1) = SafeDiv(PipeResults(p).PStatic1 * 144, PipeResults(p).Rho1 * FluidRg * PipeResults(p).TStatic1)
+                .OutputZ(2) = SafeDiv(PipeResults(p).PStatic2 * 144, PipeResults(p).Rho2 * FluidRg * PipeResults(p).TStatic2)
             End With
         Next p
 
@@ -1372,7 +1504,7 @@ Module SolveMod
                 .PStaticOut = .PStagOut
                 .TStaticIn = .TStagIn
                 .TStaticOut = .TStagOut
-                .RhoIn = .PStagIn * 144 / (FluidRg * .TStagIn)
+                .RhoIn = FluidDensity(.PStagIn, .TStagIn)
                 .K = 0
                 If JctNodeOut(j) <> JctNodeIn(j) Then .K = JunctionLossK(j)
                 'flow balance: net flow leaving the junction into its pipes is the external flow
@@ -1425,8 +1557,9 @@ Module SolveMod
     End Sub
 
     ''' <summary>
-    ''' Static state at a pipe end from the stagnation state and the mass flow, for an ideal gas:
-    ''' T0/T = 1 + (gamma-1)/2 M^2, P0/P = (T0/T)^(gamma/(gamma-1)).
+    ''' Static state at a pipe end from the stagnation state and the mass flow, by the perfect-gas
+    ''' relations T0/T = 1 + (gamma-1)/2 M^2, P0/P = (T0/T)^(gamma/(gamma-1)), with the fluid's
+    ''' density at the static state and the sonic speed sqrt(gamma P/rho gc).
     ''' </summary>
     Private Sub StaticState(ByVal Mdot As Double, ByVal A As Double, ByVal P0 As Double, ByVal T0 As Double, ByRef P As Double, ByRef T As Double, ByRef Rho As Double, ByRef V As Double, ByRef Mach As Double, ByRef Sonic As Double)
         Dim i As Integer
@@ -1439,9 +1572,9 @@ Module SolveMod
             Ratio = 1 + (FluidGamma - 1) / 2 * Mach * Mach
             T = T0 / Ratio
             P = P0 / Ratio ^ (FluidGamma / (FluidGamma - 1))
-            Rho = P * 144 / (FluidRg * T)
+            Rho = FluidDensity(P, T)
             If A > 0 And Rho > 0 Then V = Math.Abs(Mdot) / (Rho * A) Else V = 0
-            Sonic = Math.Sqrt(FluidGamma * FluidRg * T * GC)
+            Sonic = Math.Sqrt(FluidGamma * P * 144 / Rho * GC)
             Dim NewMach As Double = V / Sonic
             If NewMach > 1 Then NewMach = 1
             If Math.Abs(NewMach - Mach) < 0.0000001 Then

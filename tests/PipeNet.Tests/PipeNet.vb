@@ -41,11 +41,12 @@ Friend Module PipeNet
     End Function
 
     ''' <summary>
-    ''' Two assigned-pressure junctions (14.8 and 14.7 psia, 68 deg. F) placed on the workspace and one
-    ''' pipe between them (1000 ft, 0.05 ft inside diameter), the way the API adds them; the data
-    ''' go into the members the property windows fill. The working fluid is air.
+    ''' Two assigned-pressure junctions (P1, by default 14.8, and 14.7 psia, at TdegF, by default 68
+    ''' deg. F) placed on the workspace and one pipe between them (by default 1000 ft long, 0.05 ft
+    ''' inside diameter), the way the API adds them; the data go into the members the property
+    ''' windows fill. The working fluid is air.
     ''' </summary>
-    Friend Sub BuildTwoPressureModel()
+    Friend Sub BuildTwoPressureModel(Optional ByVal P1 As Single = 14.8, Optional ByVal TdegF As Single = 68, Optional ByVal LengthFt As Single = 1000, Optional ByVal IDFt As Single = 0.05)
         Dim Api As New AFTAPI.AFTAPIService
         Assert.Equal("", Api.AFTAPIAddJctByCoords(JunctionTypeEnum.PRESSURE_KNOWN, 1, 100, 100))
         Assert.Equal("", Api.AFTAPIAddJctByCoords(JunctionTypeEnum.PRESSURE_KNOWN, 2, 400, 100))
@@ -54,20 +55,20 @@ Friend Module PipeNet
         AutoConnectAll(False)
         Assert.Equal(JctIndexFromTag(1), PipeObj(1).UpstreamJctIndex)
         Assert.Equal(JctIndexFromTag(2), PipeObj(1).DownstreamJctIndex)
-        For Each Jct As Object() In {New Object() {1, 14.8!}, New Object() {2, 14.7!}}
+        For Each Jct As Object() In {New Object() {1, P1}, New Object() {2, 14.7!}}
             With JctObj(JctIndexFromTag(CInt(Jct(0))))
                 .JPresKnown.Pressure = CSng(Jct(1))
                 .JPresKnown.PressureUnits = "psia"
-                .JPresKnown.Temperature = 68
+                .JPresKnown.Temperature = TdegF
                 .JPresKnown.TemperatureUnits = "deg. F"
                 .IsJctDefined(False, False)
             End With
         Next
         With PipeObj(1)
             .LengthUnits = "feet"
-            .AddLengthSegment(1000)
+            .AddLengthSegment(LengthFt)
             .IDUnits = "feet"
-            .ID = 0.05
+            .ID = IDFt
             .IsPipeDefined(True)
         End With
         ReDim SystemData.ProjectFluid(1)
