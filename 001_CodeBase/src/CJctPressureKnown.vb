@@ -58,6 +58,8 @@ Friend Class CJctPressureKnown
     Private mvarEventSecondLocation(1) As Integer
     Private mvarEventSecondObject(1) As Integer
     Private mvarTransientSpecialCondition As Integer
+    ' The steady pressure (psia) at the start of a time simulation.
+    Private mvarSteadyPressureSolver As Single
     Private mvarOptimizeFlag As Integer
     Public JctCostDBDesc As String
     Private mvarNumMDParameters As Integer
@@ -824,8 +826,29 @@ Friend Class CJctPressureKnown
         If Not Defined Then JctPropertiesOK = False
     End Function
 
+    ''' <summary>
+    ''' A change instruction from outside (the Excel change data): the pressure setting, or the
+    ''' temperature while heat transfer is modeled, in the junction's own units, as the tank takes
+    ''' its surface pressure and temperature. A value that is not above absolute zero is refused.
+    ''' </summary>
     Public Function ChangeJctSpecificParams(ByRef PrameterID As COMPDATA.ChangeParamsEnum, ByRef ChangeCode As COMPDATA.ChangeCodeEnum, ByRef NewSingleParam As Single, ByRef NewIntParam As Integer, ByRef NewStringParam As String) As COMPDATA.ChangeObjErrorEnum
-        ChangeJctSpecificParams = COMPDATA.ChangeObjErrorEnum.chngerrInvalidParamID
+        Dim NewValue As Single
+        ChangeJctSpecificParams = COMPDATA.ChangeObjErrorEnum.chngerrNone
+        Select Case PrameterID
+            Case COMPDATA.ChangeParamsEnum.prmJctPresKnownPressureSet
+                NewValue = Pressure
+                ChangeSingleValue(ChangeCode, NewSingleParam, NewValue, ChangeJctSpecificParams)
+                If ChangeJctSpecificParams <> COMPDATA.ChangeObjErrorEnum.chngerrNone Then Exit Function
+                If UNITS.ConvertPressure(NewValue, PressureUnits, "psia", -1) > 0 Then Pressure = NewValue Else ChangeJctSpecificParams = COMPDATA.ChangeObjErrorEnum.chngerrParamValueInvalid
+            Case COMPDATA.ChangeParamsEnum.prmJctPresKnownTemp
+                If Not IsHeatTransferModeled() Then Return COMPDATA.ChangeObjErrorEnum.chngerrParamConflict
+                NewValue = Temperature
+                ChangeSingleValue(ChangeCode, NewSingleParam, NewValue, ChangeJctSpecificParams)
+                If ChangeJctSpecificParams <> COMPDATA.ChangeObjErrorEnum.chngerrNone Then Exit Function
+                If ConvertTemperature(NewValue, TemperatureUnits, "deg. R") > 0 Then Temperature = NewValue Else ChangeJctSpecificParams = COMPDATA.ChangeObjErrorEnum.chngerrParamValueInvalid
+            Case Else
+                ChangeJctSpecificParams = COMPDATA.ChangeObjErrorEnum.chngerrInvalidParamID
+        End Select
     End Function
 
     ''' <summary>
@@ -838,10 +861,28 @@ Friend Class CJctPressureKnown
         If UnitsExist(TemperatureUnits) Then TemperatureSolver = ConvertTemperature(Temperature, TemperatureUnits, "")
     End Sub
 
+    ''' <summary>
+    ''' Keeps the steady pressure (psia) that the transient pressures given in percent refer to.
+    ''' </summary>
     Public Sub SetupTransientData(Optional ByRef ClearMessagesFlag As Boolean = True)
+        mvarSteadyPressureSolver = PressureSolver
     End Sub
 
+    ''' <summary>
+    ''' The pressure of the first transient table at the simulation time (time data only, not
+    ''' events): in the table's pressure units, or in percent of the steady pressure. A transient
+    ''' special condition or a table that doesn't vary keeps the steady pressure.
+    ''' </summary>
     Public Sub TransientUpdate()
+        Dim Value As Single
+        If TransientSpecialCondition <> 0 Or AbsoluteTime <> 0 Then Exit Sub
+        If Not mvarTransientData(0).YDataVaries(1) Then Exit Sub
+        Value = SolveMod.TransientTableValue(mvarTransientData(0), RepeatTransient(0))
+        If PctDependentValues = 0 Then
+            PressureSolver = UNITS.ConvertPressure(Value, mvarTransientData(0).YUnits(1), "", -1)
+        Else
+            PressureSolver = mvarSteadyPressureSolver * Value / 100
+        End If
     End Sub
 
     Public Sub TransferXTSAndGSCValuesToSolver(ByRef solverValueType As solverValueTypeEnum, Optional ByRef GSCParameter As Integer = 0, Optional ByRef ValueToSet As Single = 0)

@@ -139,6 +139,7 @@ Partial Public Class MDI_Form
     ''' </summary>
     Public Sub MNU_FileExportInput()
         Dim TempForm As New ExcelForm
+        TempForm.SetInitialInfo()
         TempForm.ShowDialog(Me)
     End Sub
 
@@ -231,11 +232,13 @@ Partial Public Class MDI_Form
     End Sub
 
     ''' <summary>
-    ''' Copies from the active window: the workspace objects, or the graph.
+    ''' Copies from the active window: the workspace objects, the graph, or the output table in focus.
     ''' </summary>
     Public Sub MNU_EditCopy()
         If PrimaryWindowActive = PrimaryWindowEnum.GRAPH_RESULTS_WINDOW Then
             MNU_EditCopyGraphics()
+        ElseIf PrimaryWindowActive = PrimaryWindowEnum.OUTPUT_WINDOW Then
+            CopyGridToClipboard(FORMOutput.ActiveTable())
         Else
             WorkspaceCopy()
         End If
@@ -537,6 +540,7 @@ Partial Public Class MDI_Form
     Public Sub MNU_AnalysisTime()
         If XTSEnabled Then
             MNU_AnalysisTypeIndex(If(AnalysisType = analysisTypeEnum.analysisTypeSteady, 2, 1))
+            If AnalysisType = analysisTypeEnum.analysisTypeTransientXTS Then MNU_AnalysisTransientControl()
         Else
             MNU_AnalysisTypeIndex(1)
         End If
@@ -644,10 +648,12 @@ Partial Public Class MDI_Form
     End Sub
 
     ''' <summary>
-    ''' Transient control: this version has no transient control window (its settings come from
-    ''' the INI, Read_INI_TransientControlPreferences).
+    ''' Transient control: the time simulation's start and stop time, time step and output
+    ''' frequency.
     ''' </summary>
     Public Sub MNU_AnalysisTransientControl()
+        Dim TempForm As New TransientControlForm
+        TempForm.ShowDialog(Me)
     End Sub
 
     ''' <summary>
@@ -767,9 +773,10 @@ Partial Public Class MDI_Form
 #Region "Arrange"
 
     ''' <summary>
-    ''' Sorting of the output tables: the output window of this version has no sort routine.
+    ''' Sort Table By: the output table in focus, by its selected column.
     ''' </summary>
     Public Sub MNU_ArrangeSort()
+        FORMOutput.SortTable()
     End Sub
 
     ''' <summary>

@@ -238,6 +238,8 @@ Module SolveMod
                     Else
                         Call SolveDesignSearch(ShowProgress)
                     End If
+                ElseIf IsTransientRun(RunType) Then
+                    Call SolveTransient(ShowProgress, Msg)
                 Else
                     Call SolveNetwork(ShowProgress)
                 End If
@@ -260,7 +262,7 @@ Module SolveMod
 
         Select Case SolverError
             Case SolverErrorEnum.NO_ERRORS
-                OutputData.IsThereOutput = 1
+                OutputData.IsThereOutput = True
                 IsCurrentScenarioOutputDisplayed = True
                 'the scenario keeps the results (junction and pipe ArchiveOutput); graph re-runs do not replace them
                 If RunType = runsolverEnum.runsolverNormal Or RunType = runsolverEnum.runsolverBatch Then
