@@ -140,6 +140,7 @@ Partial Public Class MDI_Form
     ''' </summary>
     Public Sub MNU_FileExportInput()
         Dim TempForm As New ExcelForm
+        TempForm.SetInitialInfo()
         TempForm.ShowDialog(Me)
     End Sub
 
@@ -232,11 +233,13 @@ Partial Public Class MDI_Form
     End Sub
 
     ''' <summary>
-    ''' Copies from the active window: the workspace objects, or the graph.
+    ''' Copies from the active window: the workspace objects, the graph, or the output table in focus.
     ''' </summary>
     Public Sub MNU_EditCopy()
         If PrimaryWindowActive = PrimaryWindowEnum.GRAPH_RESULTS_WINDOW Then
             MNU_EditCopyGraphics()
+        ElseIf PrimaryWindowActive = PrimaryWindowEnum.OUTPUT_WINDOW Then
+            CopyGridToClipboard(FORMOutput.ActiveTable())
         Else
             WorkspaceCopy()
         End If
@@ -315,11 +318,11 @@ Partial Public Class MDI_Form
     End Sub
 
     Public Sub MNU_EditSpecialConditions()
-        SetSpclCondMenu(Not FORMMenus.tb_Edit_specialconditions.Checked)
+        SetSelectedSpecial()
     End Sub
 
     Public Sub MNU_EditRenumber()
-        MNU_EditRenumberWizard()
+        FORMWorkspace.RenumberAutomatic()
     End Sub
 
     ''' <summary>
@@ -337,7 +340,7 @@ Partial Public Class MDI_Form
     End Sub
 
     Public Sub MNU_EditRenumberIncrement()
-        MNU_EditRenumberWizard()
+        FORMWorkspace.RenumberIncrement()
     End Sub
 
     Public Sub MNU_EditGlobalPipes()
@@ -364,11 +367,21 @@ Partial Public Class MDI_Form
         Dim LocNameForm As New NameForm
         LocNameForm.Text = "Create Group"
         If LocNameForm.ShowDialog(Me) <> DialogResult.OK Then Exit Sub
-        WkspGroups.AddGroup(LocNameForm.TXT_Name.Text)
+        If Not WkspGroups.AddGroup(LocNameForm.TXT_Name.Text) Then Exit Sub
+        ' The new group, the last one, holds the selected pipes and junctions.
+        With WkspGroups(WkspGroups.NumGroups)
+            For i As Integer = 1 To NumberSelectedPipes
+                .AddPipe(PipeObj(SelectPipeArray(i)).Number)
+            Next
+            For i As Integer = 1 To NumberSelectedJunctions
+                .AddJct(JctObj(SelectJctArray(i)).Number)
+            Next
+        End With
     End Sub
 
     Public Sub MNU_EditGroupManager()
-        MNU_EditGroupSelect()
+        Dim TempForm As New GroupManagerForm
+        TempForm.SetUpGroupManagerForm(False, CGroup.grouptypeEnum.grouptypeGeneral)
     End Sub
 
     Public Sub MNU_Edit_SelectIcon()
@@ -785,9 +798,10 @@ Partial Public Class MDI_Form
 #Region "Arrange"
 
     ''' <summary>
-    ''' Sorting of the output tables: the output window of this version has no sort routine.
+    ''' Sort Table By: the output table in focus, by its selected column.
     ''' </summary>
     Public Sub MNU_ArrangeSort()
+        FORMOutput.SortTable()
     End Sub
 
     ''' <summary>
@@ -832,6 +846,9 @@ Partial Public Class MDI_Form
     End Sub
 
     Public Sub MNU_ArrangeLock()
+        ' The command turns the lock over: the state shown (the selection's) is reversed, and
+        ' CheckLock applies it to the selected objects.
+        If GetLockState() = 0 Then SetLockState(1) Else SetLockState(0)
         CheckLock()
     End Sub
 

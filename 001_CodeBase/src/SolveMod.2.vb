@@ -23,6 +23,7 @@ Partial Module SolveMod
         kViscosity
         kPressureGradient
         kHeatRate
+        kFraction
     End Enum
 
     ''' <summary>
@@ -62,6 +63,8 @@ Partial Module SolveMod
                 F = Convert_To_PsiaPerFt(Units)
             Case ValueKindEnum.kHeatRate
                 F = Convert_To_Btu_p_s(Units)
+            Case ValueKindEnum.kFraction
+                F = Convert_To_Decimal(Units)
             Case Else
                 Return Value
         End Select
@@ -125,9 +128,9 @@ Partial Module SolveMod
                 Case PipeOutputParameters.OUT_PIPE_RHO_IN : Kind = ValueKindEnum.kDensity : Return .Rho1
                 Case PipeOutputParameters.OUT_PIPE_RHO_OUT : Kind = ValueKindEnum.kDensity : Return .Rho2
                 Case PipeOutputParameters.OUT_PIPE_RHO_AVG : Kind = ValueKindEnum.kDensity : Return (.Rho1 + .Rho2) / 2
-                Case PipeOutputParameters.OUT_PIPE_RHO_O_IN : Kind = ValueKindEnum.kDensity : Return SafeDiv(.PStag1 * 144, FluidRg * .TStag1)
-                Case PipeOutputParameters.OUT_PIPE_RHO_O_OUT : Kind = ValueKindEnum.kDensity : Return SafeDiv(.PStag2 * 144, FluidRg * .TStag2)
-                Case PipeOutputParameters.OUT_PIPE_RHO_O_AVG : Kind = ValueKindEnum.kDensity : Return SafeDiv((.PStag1 + .PStag2) * 72, FluidRg * .TStag1)
+                Case PipeOutputParameters.OUT_PIPE_RHO_O_IN : Kind = ValueKindEnum.kDensity : Return FluidDensity(.PStag1, .TStag1)
+                Case PipeOutputParameters.OUT_PIPE_RHO_O_OUT : Kind = ValueKindEnum.kDensity : Return FluidDensity(.PStag2, .TStag2)
+                Case PipeOutputParameters.OUT_PIPE_RHO_O_AVG : Kind = ValueKindEnum.kDensity : Return FluidDensity((.PStag1 + .PStag2) / 2, .TStag1)
                 Case PipeOutputParameters.OUT_PIPE_MU_IN, PipeOutputParameters.OUT_PIPE_MU_OUT, PipeOutputParameters.OUT_PIPE_MU_AVG : Kind = ValueKindEnum.kViscosity : Return .Mu
                 Case PipeOutputParameters.OUT_PIPE_CP_IN, PipeOutputParameters.OUT_PIPE_CP_OUT, PipeOutputParameters.OUT_PIPE_CP_AVG : Return Cp
                 Case PipeOutputParameters.OUT_PIPE_A_IN : Kind = ValueKindEnum.kVelocity : Return .Sonic1
@@ -360,6 +363,10 @@ Partial Module SolveMod
                     Case pumpsumOutputEnum.pumpsumMassFlow : V = JctValue(j, JctOutputParameters.OUT_JCT_M_THRU, Kind)
                     Case pumpsumOutputEnum.pumpsumDP : V = -JctValue(j, JctOutputParameters.OUT_JCT_DPO, Kind)
                     Case pumpsumOutputEnum.pumpsumDH : V = -JctValue(j, JctOutputParameters.OUT_JCT_DH, Kind)
+                    Case pumpsumOutputEnum.pumpsumSpeed : V = JctResults(j).Speed : Kind = ValueKindEnum.kFraction
+                    Case pumpsumOutputEnum.pumpsumOverallEff : V = JctResults(j).Efficiency : Kind = ValueKindEnum.kFraction
+                    Case pumpsumOutputEnum.pumpsumOverallPower : V = JctResults(j).Power : Kind = ValueKindEnum.kHeatRate
+                    Case pumpsumOutputEnum.pumpsumCompRatio : V = SafeDiv(JctResults(j).PStagOut, JctResults(j).PStagIn)
                 End Select
             End If
             If ConvertUnits Then V = ConvertFromSolver(V, Kind, Units)
@@ -469,13 +476,13 @@ Partial Module SolveMod
     ''' <summary>
     ''' Static density (lbm/ft3) at Station of a pipe (1 inlet, 2 outlet) from the last solution.
     ''' A static pressure in psia above -1E+20 gives the density at that pressure and the
-    ''' station's static temperature instead (ideal gas).
+    ''' station's static temperature instead.
     ''' </summary>
     Public Function DensityStaticInPipe(ByVal PipeIndex As Integer, ByVal Station As Integer, Optional ByVal StaticPressure As Double = -1.0E+20) As Double
         If PipeIndex < 1 Or PipeIndex > PipeResults.GetUpperBound(0) Then Return 0
         With PipeResults(PipeIndex)
             If StaticPressure > -1.0E+20 And FluidRg > 0 Then
-                Return StaticPressure * 144.0 / (FluidRg * If(Station = 1, .TStatic1, .TStatic2))
+                Return FluidDensity(StaticPressure, If(Station = 1, .TStatic1, .TStatic2))
             End If
             Return If(Station = 1, .Rho1, .Rho2)
         End With
@@ -526,7 +533,8 @@ Partial Module SolveMod
     End Function
 
     ''' <summary>
-    ''' Text of the text-only pipe parameter ParamID (name, size, connecting junctions, status)
+    ''' Text of the text-only pipe parameter ParamID (name, material, size, type, connecting
+    ''' junctions, status, roughness type, heat transfer model, fluid)
     ''' into Values(PipeIndex), for every pipe when PipeIndex is 0. Image is the visual report
     ''' image or graph line asking (the steady solution's text is the same for all) and TimeStep
     ''' the transient step (-1 for the steady solution).
@@ -545,6 +553,18 @@ Partial Module SolveMod
                         Values(p) = ToSTR(.UpstreamJctLabel) & " - " & ToSTR(.DownstreamJctLabel)
                     Case PipeOutputParameters.OUT_PIPE_STATUS
                         Values(p) = If(p <= PipeResults.GetUpperBound(0) AndAlso PipeResults(p).Closed, "Closed", "Open")
+                    Case PipeOutputParameters.OUT_PIPE_MAT
+                        Values(p) = .Material
+                    Case PipeOutputParameters.OUT_PIPE_SCH
+                        Values(p) = .MaterialType
+                    Case PipeOutputParameters.OUT_PIPE_EPS
+                        Values(p) = PIPEMod.GetRoughText(.RoughnessType)
+                    Case PipeOutputParameters.OUT_PIPE_HTMODEL
+                        ' The model numbers of the pipe window's list.
+                        Values(p) = CStr(Choose(.HeatTransferModel + 1, "Adiabatic", "Isothermal", "Convective Heat Transfer", "Constant Heat Flux", "Constant Heat Rate", "Convective Heat Transfer and Heat Flux"))
+                    Case PipeOutputParameters.OUT_PIPE_FLUID
+                        ' A pipe of its own fluid names it; the others carry the system's.
+                        Values(p) = If(Len(Trim(.FluidName)) > 0 Or SystemData.NumberOfProjectFluids = 0, .FluidName, SystemData.ProjectFluid(1).FluidName)
                     Case Else
                         Values(p) = .NumberAndName(True)
                 End Select
