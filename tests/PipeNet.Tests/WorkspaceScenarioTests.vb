@@ -113,7 +113,7 @@ Public Class WorkspaceScenarioTests
     ' its scenarios, so that a child can be made of them.
     <Fact>
     Public Sub NewAndReopenedModelsShowTheirScenarioTree()
-        Dim Tree As TreeView = ModelWithAChild("Child", 2).TVW_Scenarios
+        Dim Tree As TreeView = ModelWithAChild("Child", 1).TVW_Scenarios
         Dim ModelFile As String = TempFile("Scenarios.aro")
         Dialogs.AnswerFile(ModelFile)
         FORMMDI.MNU_FileSaveAs()
@@ -123,6 +123,7 @@ Public Class WorkspaceScenarioTests
         Assert.Empty(Tree.Nodes(0).Nodes)
         ' Reopened from the recent files (a second Mono file dialog after a save crashes Mono at the
         ' end of the run); File, Open loads the model the same way.
+        KeepTheModelsFluid()
         FORMMDI.MNU_FilePrevious(1)
         Assert.Equal(2, ScenarioMgr.NumScenarios)
         Assert.Equal("Child", Tree.Nodes(0).Nodes(0).Text)
@@ -143,14 +144,19 @@ Public Class WorkspaceScenarioTests
                                          f.BTN_OK.PerformClick()
                                      End Sub)
         For Load As Integer = 1 To Loads
-            Dialogs.Answer(Of GeneralOptionsForm)(Sub(f)
-                                                       f.OPT_GeneralOptions_Option2.Checked = True
-                                                       f.BTN_OK.PerformClick()
-                                                   End Sub)
+            KeepTheModelsFluid()
         Next
         Click(Manager, Manager.tsb_CreateChild)
         Return Manager
     End Function
+
+    ' Answers the question a scenario's load asks about the test's air: the model's fluid is kept.
+    Private Shared Sub KeepTheModelsFluid()
+        Dialogs.Answer(Of GeneralOptionsForm)(Sub(f)
+                                                   f.OPT_GeneralOptions_Option2.Checked = True
+                                                   f.BTN_OK.PerformClick()
+                                               End Sub)
+    End Sub
 
     ' A click on one of the scenario manager's commands, as its command holder passes it on.
     Private Shared Sub Click(ByVal Manager As ScenarioMgrControl, ByVal Command As C1.Win.C1Command.C1Command)
