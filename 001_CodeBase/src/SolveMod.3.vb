@@ -64,6 +64,7 @@ Partial Module SolveMod
         Call FillOutputTable(FORMOutput.GRD_PipeOutput, True)
         FORMOutput.SetUpJunctionTables()
         Call FillOutputTable(FORMOutput.GRDLST_JunctionOutput(0), False)
+        Call FORMOutput.CheckDesignAlerts()
         ' ClearFormOutputCtrls hid the panels and took out the tab pages; the tables are shown again.
         With FORMOutput
             .ShowLabelDirections(False)

@@ -113,6 +113,28 @@ Public Class AnalysisSetupTests
         Assert.InRange(JctObj(JctIndexFromTag(3)).JPresKnown.PressureSolver, 14.85!, 14.865!)
     End Sub
 
+    ' The two-pressure model's pipe carries the hand flow, 4.41E-4 lbm/sec, of air at about
+    ' 0.0757 lbm/ft3 through 0.05 ft (0.0019635 ft2): 4.41E-4 / (0.0757 x 0.0019635) = 2.97 ft/s.
+    ' A design alert of at most 1 ft/s velocity on the pipe is shown after a run, its inlet and
+    ' outlet velocities marked.
+    <Fact>
+    Public Sub DesignAlertOnThePipeIsShownAfterARun()
+        BuildTwoPressureModel()
+        ' What the design alert manager's Update and the pipe window's OK store: a pipe alert set
+        ' with the average velocity (output parameter 7) at most 1 feet/sec, given to the pipe.
+        Dim SetIndex As Integer = DesignAlertMgr.CreateNewDASet("Max velocity", COMPDATA.objtypesEnum.objtypePipe, CDesignAlertSet.actiontypeEnum.actiontypeAny_OR)
+        DesignAlertMgr.DesignAlertSet(SetIndex).AddDAParameter(7, MaxMinEnum.MaxFlag, 1.0!, "feet/sec")
+        PipeObj(1).AddDesignAlert(DesignAlertMgr.DesignAlertSet(SetIndex).DASetID, 2)
+        FORMMDI.MNU_AnalysisRun()
+        Assert.True(FORMOutput.DesignAlertsExist)
+        Assert.Equal("Design Alerts", FORMOutput.BTN_AlertText.Text)
+        Dim Grid As RENVEVIAGrid = FORMOutput.GRD_PipeOutput
+        Dim Marked As Integer() = Enumerable.Range(1, Grid.Cols - 1).Where(Function(c) CType(Grid.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpBackColor, 1, c), Drawing.Color) = OutputData.DesignAlertBackColor).ToArray()
+        Assert.Equal({"Vel. In" & vbCrLf & "(feet/sec)", "Vel. Out" & vbCrLf & "(feet/sec)"}, Marked.Select(Function(c) Grid.TextMatrix(0, c)))
+        Assert.InRange(CDbl(Grid.TextMatrix(1, Marked(0))), 2.9, 3.0)
+        Assert.Empty(Dialogs.Messages)
+    End Sub
+
     <Fact>
     Public Sub SolutionAdvancedSetAsDefaultWritesTheIni()
         BuildTwoPressureModel()
