@@ -116,13 +116,13 @@ Partial Friend Class GraphDataForm
         tl_XTSTimes.Visible = True
         lbl_XTSTimes.Visible = True
         ' Only empty boxes are filled, so times the user has typed survive a unit change. The
-        ' stored start time is multiplied by the factor from the transient time units to the
-        ' current X-axis units.
+        ' stored start and stop times are in seconds, so they are multiplied by the factor from
+        ' seconds to the current X-axis units.
         If Len(txt_XTSTimeRangeStart.Text) = 0 Then
-            txt_XTSTimeRangeStart.Text = ToSTR(COMPDATA.TransientControl.StartTimeSeconds * UNITS.GetConversionFactor(24, COMPDATA.TransientControl.TimeUnits, cmb_XTSXUnits.Text))
+            txt_XTSTimeRangeStart.Text = ToSTR(COMPDATA.TransientControl.StartTimeSeconds * UNITS.GetConversionFactor(24, "seconds", cmb_XTSXUnits.Text))
         End If
         If Len(txt_XTSTimeRangeStop.Text) = 0 Then
-            txt_XTSTimeRangeStop.Text = ToSTR(COMPDATA.TransientControl.StopTimeSeconds * UNITS.GetConversionFactor(24, COMPDATA.TransientControl.TimeUnits, cmb_XTSXUnits.Text))
+            txt_XTSTimeRangeStop.Text = ToSTR(COMPDATA.TransientControl.StopTimeSeconds * UNITS.GetConversionFactor(24, "seconds", cmb_XTSXUnits.Text))
         End If
         ValidateMe()
 
