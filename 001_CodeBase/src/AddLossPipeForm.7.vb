@@ -27,10 +27,10 @@ Partial Friend Class AddLossPipeForm
         Dim i As CAddLoss.addlossCatEnum
         Dim retval As String = ""
 
-        ' The loop runs over the category values from Elbow to Other, so tokens come out in
-        ' enum order, not in the order of the Case blocks below. A category whose count in
+        ' The loop runs over the category values from Elbow to the last (Flange), so tokens come
+        ' out in enum order, not in the order of the Case blocks below. A category whose count in
         ' mvarCatCount is zero is skipped, even if its grid has rows.
-        For i = CAddLoss.addlossCatEnum.addlossCatElbow To CAddLoss.addlossCatEnum.addlossCatOther
+        For i = CAddLoss.addlossCatEnum.addlossCatElbow To CAddLoss.addlossCatEnum.addlossCatMax
             If mvarCatCount(i) > 0 Then
                 Select Case i
                     Case CAddLoss.addlossCatEnum.addlossCatChkValve

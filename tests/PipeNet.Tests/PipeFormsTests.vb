@@ -138,22 +138,25 @@ Public Class PipeFormsTests
 
     ' The shipped internal database's pipe materials: Steel - ANSI, 2 inch, Schedule 40 picked in
     ' the pipe window gives the pipe its inside diameter, 2.375 - 2 x 0.154 = 2.067 in. (ASME
-    ' B36.10M), and the commercial steel roughness 0.0018 in.
+    ' B36.10M), and the commercial steel roughness 0.0018 in., shown in the window's roughness box.
     <Fact>
     Public Sub PipeWindowMaterialSizeAndTypeSetDiameterAndRoughness()
         BuildTwoPressureModel()
         Dim Picked As Boolean = True
+        Dim Shown As String = Nothing
         Dialogs.Answer(Of PipeForm)(
             Sub(frm)
                 Picked = Picked And Change_ComboBox_ListIndex(frm.CMB_Material, "Steel - ANSI", False, False, False)
                 Picked = Picked And Change_ComboBox_ListIndex(frm.CMB_Size, "2 inch", False, False, False)
                 Picked = Picked And Change_ComboBox_ListIndex(frm.CMB_Type, "Schedule 40", False, False, False)
+                Shown = frm.TXT_Friction.Text & " " & frm.CMB_FrictionUnits.Text
                 frm.BTN_OK.PerformClick()
             End Sub)
         FORMWorkspace.WorkspacePipeIndex = 1
         OpenSpecWindow()
         Assert.True(Picked)
         Assert.Empty(Dialogs.Messages)
+        Assert.Equal("0.0018 inches", Shown)
         With PipeObj(1)
             Assert.Equal(2.067!, .ID)
             Assert.Equal("inches", .IDUnits)
@@ -162,11 +165,11 @@ Public Class PipeFormsTests
         End With
     End Sub
 
-    ' The shipped fittings: a flush sharp-edged entrance (K 0.5) and a pipe exit (K 1.0, Crane
-    ' TP-410 A-29) given a quantity of 1 in the fittings window total K 0.5 + 1.0 = 1.50.
-    <Fact>
-    Public Sub TwoFittingsPickedGiveTheSumOfTheirK()
-        BuildTwoPressureModel()
+    ' The pipe window's Fittings & Losses: each pick (a grid's name, an item, its quantity) is typed
+    ' in its grid through the grid's AfterEdit handler, as the window's own summary delete calls it
+    ' after setting the cell (the grid stand-in's editor does not open on an outline item row), and
+    ' both windows are OK'd. Gives the pipe window's total K after the fittings window.
+    Private Shared Function PickFittings(ByVal ParamArray Picks As String()()) As String
         Dim TotalK As String = ""
         Dialogs.Answer(Of PipeForm)(
             Sub(frm)
@@ -177,22 +180,46 @@ Public Class PipeFormsTests
             End Sub)
         Dialogs.Answer(Of AddLossPipeForm)(
             Sub(frm)
-                frm.TAB_Losses.SelectedTab = frm.TAB_EntranceExits
-                Dim Grid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic = frm.GRD_AddLoss_EntranceExits
-                For Row As Integer = 1 To Grid.Rows - 1
-                    If Grid.TextMatrix(Row, 0) = "Flush sharp-edged (C)" Or Grid.TextMatrix(Row, 0) = "Projecting sharp-edged or rounded (C)" Then
-                        ' A quantity typed in the cell: the grid's AfterEdit handler, as the window's
-                        ' own summary delete calls it after setting the cell.
-                        Grid.TextMatrix(Row, 1) = "1"
-                        GetType(AddLossPipeForm).GetMethod("GRD_AddLoss_EntranceExits_AfterEdit", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm, {Grid, New C1.Win.C1FlexGrid.RowColEventArgs(Row, 1)})
-                    End If
+                For Each Pick As String() In Picks
+                    Dim Grid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic = CType(CallByName(frm, Pick(0), CallType.Get), C1.Win.C1FlexGrid.Classic.C1FlexGridClassic)
+                    ShowTabOf(Grid, frm.TAB_Losses)
+                    For Row As Integer = 1 To Grid.Rows - 1
+                        If Grid.TextMatrix(Row, 0) = Pick(1) Then
+                            Grid.TextMatrix(Row, 1) = Pick(2)
+                            GetType(AddLossPipeForm).GetMethod(Pick(0) & "_AfterEdit", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm, {Grid, New C1.Win.C1FlexGrid.RowColEventArgs(Row, 1)})
+                        End If
+                    Next
                 Next
                 frm.BTN_OK.PerformClick()
             End Sub)
         FORMWorkspace.WorkspacePipeIndex = 1
         OpenSpecWindow()
+        Return TotalK
+    End Function
+
+    ' The shipped fittings: a flush sharp-edged entrance (K 0.5) and a pipe exit (K 1.0, Crane
+    ' TP-410 A-29) given a quantity of 1 in the fittings window total K 0.5 + 1.0 = 1.50.
+    <Fact>
+    Public Sub TwoFittingsPickedGiveTheSumOfTheirK()
+        BuildTwoPressureModel()
+        Dim TotalK As String = PickFittings({"GRD_AddLoss_EntranceExits", "Flush sharp-edged (C)", "1"},
+                                            {"GRD_AddLoss_EntranceExits", "Projecting sharp-edged or rounded (C)", "1"})
         Assert.Empty(Dialogs.Messages)
         Assert.Equal("1.50", TotalK)
+    End Sub
+
+    ' A pipe exit (K 1.0) and two couplings picked: the couplings, flange-category items, add no K
+    ' (total 1.00, in the window and for the solver) and are kept with the pipe's fittings on OK
+    ' (the category was left out of the loss data string).
+    <Fact>
+    Public Sub FlangeItemsAreKeptWithThePipeAndAddNoK()
+        BuildTwoPressureModel()
+        Dim TotalK As String = PickFittings({"GRD_AddLoss_EntranceExits", "Projecting sharp-edged or rounded (C)", "1"},
+                                            {"GRD_AddLoss_Flanges", "Coupling (O)", "2"})
+        Assert.Empty(Dialogs.Messages)
+        Assert.Equal("1.00", TotalK)
+        Assert.Equal("500004:1 700001:2", PipeObj(1).PipeLossString)
+        Assert.Equal(1.0!, PipeObj(1).AddLossObj.CalcTotalK(False, 1))
     End Sub
 
     ' System Properties lists the standard fluids of the shipped internal database, and the one
