@@ -681,6 +681,14 @@ Partial Friend Class PressureJctForm
 	End Sub
 	
 	''' <summary>
+	''' The Periodic Pressure box sits on the caption of the periodic frame: checked, the frame's
+	''' frequency, amplitude and chopped sine entries take input; unchecked, they are locked.
+	''' </summary>
+	Private Sub CHK_Periodic_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CHK_Periodic.CheckStateChanged
+		FRM_Periodic.Enabled = (CHK_Periodic.CheckState = System.Windows.Forms.CheckState.Checked)
+	End Sub
+	
+	''' <summary>
 	''' A custom junction picked from the database list is loaded into the form; "(None)" or no
 	''' selection loads nothing.
 	''' </summary>

@@ -220,4 +220,65 @@ Public Class JunctionFormsTests
         End With
     End Sub
 
+    ' Edit, Global Junction Edit, Valves: the valve window gives the edit junction K 3.75, and only
+    ' the constant loss row, applied to both valves (one held K 1.5), sets it in each.
+    <Fact>
+    Public Sub GlobalJunctionEditSetsTheKOfBothValves()
+        BuildTwoPressureModel()
+        Dim Api As New AFTAPI.AFTAPIService
+        Assert.Equal("", Api.AFTAPIAddJctByCoords(JunctionTypeEnum.VALVE, 3, 250, 300))
+        Assert.Equal("", Api.AFTAPIAddJctByCoords(JunctionTypeEnum.VALVE, 4, 550, 300))
+        Assert.Equal("", Api.AFTAPIAddPipe(2, 1, 3))
+        Assert.Equal("", Api.AFTAPIAddPipe(3, 3, 4))
+        Assert.Equal("", Api.AFTAPIAddPipe(4, 4, 2))
+        AutoConnectAll(False)
+        Dim V1 As Integer = JctIndexFromTag(3)
+        Dim V2 As Integer = JctIndexFromTag(4)
+        JctObj(V1).JValve.LossType = 1
+        JctObj(V1).JValve.LossValueUser = 1.5
+        Dialogs.Answer(Of GlobalJctForm)(
+            Sub(f)
+                f.BTN_OpenSpecWindow.PerformClick()
+                With f.GRD_SpecificJctChanges
+                    For Row As Integer = 0 To .Rows - 1
+                        If .TextMatrix(Row, 3) = "Constant Loss Type" Then .Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpChecked, Row, 1) = C1.Win.C1FlexGrid.Classic.CellCheckedSettings.flexChecked
+                    Next
+                End With
+                f.BTN_Select_All.PerformClick()
+                f.BTN_ApplyChanges.PerformClick()
+                f.BTN_OK.PerformClick()
+            End Sub)
+        Dialogs.Answer(Of ValveForm)(
+            Sub(f)
+                f.OPT_Loss_KConstant.Checked = True
+                f.TXT_Loss.Text = "3.75"
+                f.BTN_OK.PerformClick()
+            End Sub)
+        FORMMenus.TB_EDIT_GLOBALJCTVALVE.PerformClick()
+        Assert.Equal({"Changes completed."}, Dialogs.Messages)
+        For Each V As Integer In {V1, V2}
+            Assert.Equal(1, JctObj(V).JValve.LossType)
+            Assert.Equal(3.75!, JctObj(V).JValve.LossValueUser)
+        Next
+    End Sub
+
+    ' The Periodic Pressure box on the periodic frame's caption locks the frame's entries when
+    ' cleared and frees them when checked (it starts checked).
+    <Fact>
+    Public Sub PeriodicPressureBoxLocksAndFreesThePeriodicEntries()
+        BuildTwoPressureModel()
+        Dim States As New List(Of Boolean)
+        Dialogs.Answer(Of PressureJctForm)(Sub(f)
+                                               States.Add(f.FRM_Periodic.Enabled)
+                                               f.CHK_Periodic.CheckState = CheckState.Unchecked
+                                               States.Add(f.FRM_Periodic.Enabled)
+                                               f.CHK_Periodic.CheckState = CheckState.Checked
+                                               States.Add(f.FRM_Periodic.Enabled)
+                                               f.BTN_Cancel.PerformClick()
+                                           End Sub)
+        OpenJunctionWindow(JctIndexFromTag(1))
+        Assert.Empty(Dialogs.Messages)
+        Assert.Equal({True, False, True}, States)
+    End Sub
+
 End Class
