@@ -20,15 +20,6 @@ Partial Module CommonControls
         Return NoneChecked
     End Function
 
-    ' Unchecks the option buttons in Container, the frame this program's callers pass (the shared
-    ' ClearOptions walks a control array), so that the option checked next raises CheckedChanged.
-    Friend Sub ClearOptions(ByVal Container As Control)
-        For Each Ctl As Control In Container.Controls
-            Dim Opt As RadioButton = TryCast(Ctl, RadioButton)
-            If Opt IsNot Nothing Then Opt.Checked = False
-        Next
-    End Sub
-
     ' Global edit grids hold one parameter a row: column 1 the check box that picks it, column 2
     ' the combo choice (its cell data is the combo kind the form offers, 0 for none), column 3 the
     ' parameter name and column 4 its value. RowData is the parameter's list item; section
