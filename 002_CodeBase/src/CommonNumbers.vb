@@ -219,9 +219,9 @@ Partial Module CommonNumbers
             If (IsNumeric(InString)) Then
                 CDouble = CDbl(InString)
             Else
-                ' Val reads leading digits with "." as the decimal point whatever the locale, so
-                ' "12abc" gives 12 rather than 0.
-                CDouble = Val(InString)
+                ' Text that is not a number raises the conversion error, so "12abc" gives 0 and a
+                ' caller that traps errors sees Err set.
+                CDouble = CDbl(InString)
             End If
         Else
             CDouble = 0.0

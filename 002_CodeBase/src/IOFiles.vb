@@ -178,8 +178,10 @@ Module IOFiles
         ' For mixture or vapour fraction only the type and name are read. typeRange and scratch
         ' stay 0, so the first value box is set to "0" below.
         If propVal <> propertyEnum.Property_MixtureFraction And propVal <> propertyEnum.Property_VaporFraction Then
+            ' A property without units (saturated liquid or vapour) is saved with an empty units
+            ' field, which GetStringData reports as -1.
             ReadMod.GetStringData(dataLine, dataIndex, sepType, aText, errNum)
-            If errNum <> 0 Then GoTo GetInPropError
+            If errNum > 0 Then GoTo GetInPropError
             ReadMod.GetIntegerData(dataLine, dataIndex, sepType, typeRange, errNum)
             If errNum <> 0 Then GoTo GetInPropError
             If typeRange = 0 Then

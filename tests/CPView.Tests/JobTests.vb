@@ -251,6 +251,21 @@ Public Class JobTests
     End Sub
 
     <Fact>
+    Public Sub TextAsAtmosphericPressureIsRefused()
+        Dim StillOpen As Boolean
+        Dialogs.Answer(Of UnitPreferenceForm)(
+            Sub(frm)
+                frm.TXT_AtmosphericPressure.Text = "8x"
+                frm.BTN_OK.PerformClick()
+                StillOpen = frm.Visible AndAlso frm.DialogResult = DialogResult.None
+                frm.BTN_Cancel.PerformClick()
+            End Sub)
+        MainForm.MNU_Tools_UnitPrefs.PerformClick()
+        Assert.Contains("Improper entry for pressure.", Dialogs.Messages(0))
+        Assert.True(StillOpen)
+    End Sub
+
+    <Fact>
     Public Sub ProjectSaveAsNewOpenAndLastFiles()
         Dim CpvFile As String = TempFile("Boiling.cpv")
         CalculateWaterAt100C()
@@ -292,6 +307,23 @@ Public Class JobTests
         Assert.Equal("bar", MainForm.Property1Units)
         Assert.True(CalculateAsShown(inputmodeEnum.inputmodeSingle))
         Assert.InRange(Number(Result(propertyEnum.propertyDensity, 1)), 0.2, 0.205)
+    End Sub
+
+    ' Saturated vapour at 250 kPa, by steam tables: 127.4 deg C (261.3 deg F), 1.391 kg/m3 = 0.0869 lbm/ft3.
+    <Fact>
+    Public Sub ReopenedSaturatedStateCalculates()
+        Dim CpvFile As String = TempFile("Vapour.cpv")
+        PickFluid("water")
+        Assert.True(Calculate(inputmodeEnum.inputmodeSingle, propertyEnum.propertySaturatedVapor, Nothing, {},
+                              propertyEnum.propertyPressure, "kPa", {"250"}))
+        Dialogs.AnswerFile(CpvFile)
+        MainForm.MNU_File_SaveAs.PerformClick()
+        MainForm.MNU_File_New.PerformClick()
+
+        Dialogs.AnswerFile(CpvFile)
+        MainForm.MNU_File_Open.PerformClick()
+        Assert.True(CalculateAsShown(inputmodeEnum.inputmodeSingle))
+        Assert.InRange(Number(Result(propertyEnum.propertyDensity, 1)), 0.0865, 0.0872)
     End Sub
 
     <Fact>
