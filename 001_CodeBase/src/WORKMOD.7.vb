@@ -518,7 +518,11 @@ Partial Module WORKMOD
 		If JctObj(jct).SpecialCondition > 0 Then NeedToResetConditions = True
 		' Pipes are detached first, while the junction's data is still intact. The label, group,
 		' image, tag, scenario and raw-data steps below all read JctObj(jct), so they must come
-		' before DestroyJctObject.
+		' before DestroyJctObject. The pipes' ends at this junction are left unconnected.
+		For ig = 1 To MaxPipeIndex
+			If PipeObj(ig).UpstreamJctLabel = JctObj(jct).Number Then PipeObj(ig).UpdateJctTag(-1, 0, 0, True)
+			If PipeObj(ig).DownstreamJctLabel = JctObj(jct).Number Then PipeObj(ig).UpdateJctTag(1, 0, 0, True)
+		Next ig
 		JctObj(jct).RemoveAllPipes()
 
 		SwitchAndDeleteLabel(jct)

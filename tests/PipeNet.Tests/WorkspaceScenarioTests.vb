@@ -215,6 +215,22 @@ Public Class WorkspaceScenarioTests
         Assert.Equal(JctIndexFromTag(2), PipeObj(2).UpstreamJctIndex)
     End Sub
 
+    ' Edit, Delete on J1, picked by a click, leaves P1's upstream end unconnected (J4 takes J1's
+    ' slot); Edit, Undo brings J1 back and joins P1 to it again.
+    <Fact>
+    Public Sub DeletedJunctionLeavesItsPipeUnconnectedUntilUndo()
+        BuildFourJunctionModel(100)
+        Click(JctCentre(1))
+        ClickCommand(FORMMenus.tb_Edit_Delete)
+        Assert.Equal(3, MaxJctIndex)
+        Assert.Equal(0, PipeObj(1).UpstreamJctLabel)
+        Assert.Equal(0, PipeObj(1).UpstreamJctIndex)
+        ClickCommand(FORMMenus.tb_Edit_Undo)
+        Assert.Equal(1, PipeObj(1).UpstreamJctLabel)
+        Assert.Equal(JctIndexFromTag(1), PipeObj(1).UpstreamJctIndex)
+        Assert.Equal({-1}, JctPipes(1))
+    End Sub
+
     ' Edit, Renumber, Wizard with next number 10 and step 5 (junctions only): a click on J3 in the
     ' renumber overlay makes it J10 and its pipes' ends follow; Wizard again ends the mode. Automatic
     ' from 100 then numbers the junctions in the order of their numbers (1, 2, 4, 10): 100, 105,
