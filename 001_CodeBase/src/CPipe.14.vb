@@ -417,8 +417,8 @@ Partial Friend Class CPipe
             ' 0, both quotients become NaN and every quadrant test fails. Neither Y comparison in
             ' the final branch is true then either, so the text and position are left as they
             ' were.
-            PipeLabelLength = Math.Sqrt(((Xactual(1) - Xactual(mGoPipe.RealLink.PointsCount)) ^ 2) + ((mvarY(1) - mvarY(mGoPipe.RealLink.PointsCount)) ^ 2))
-            Angle1 = (Xactual(mGoPipe.RealLink.PointsCount) - Xactual(1)) / PipeLabelLength
+            PipeLabelLength = Math.Sqrt(((mvarX(1) - mvarX(mGoPipe.RealLink.PointsCount)) ^ 2) + ((mvarY(1) - mvarY(mGoPipe.RealLink.PointsCount)) ^ 2))
+            Angle1 = (mvarX(mGoPipe.RealLink.PointsCount) - mvarX(1)) / PipeLabelLength
             Angle2 = (mvarY(1) - mvarY(mGoPipe.RealLink.PointsCount)) / PipeLabelLength
             DistBeyondX1X2 = 6
 
@@ -492,7 +492,7 @@ Partial Friend Class CPipe
                     DistCOGtoMidLabelLength = 0.5 * (Math.Sqrt((LabelHeight ^ 2) + (LabelLength ^ 2))) + DistBeyondX1X2
 
                     '          slope from start of pipe to end of pipe
-                    Slope = (mvarY(1) - mvarY(mGoPipe.RealLink.PointsCount)) / (Xactual(1) - Xactual(mGoPipe.RealLink.PointsCount))
+                    Slope = (mvarY(1) - mvarY(mGoPipe.RealLink.PointsCount)) / (mvarX(1) - mvarX(mGoPipe.RealLink.PointsCount))
 
                     ' Angle from X-axis (from EndPos(1) to EndPos(GoPipelink.PointsCount))
                     Angle = Math.Atan(Slope)
@@ -513,18 +513,18 @@ Partial Friend Class CPipe
                         ' In both diagonal branches the offset (±Angle2, ±Angle1) is perpendicular
                         ' to the chord. The centre therefore moves DelY away from the chord
                         ' midpoint along the chord's normal.
-                        CenterXpos = (0.5 * (Xactual(1) + Xactual(mGoPipe.RealLink.PointsCount))) + (DelY * Angle2)
+                        CenterXpos = (0.5 * (mvarX(1) + mvarX(mGoPipe.RealLink.PointsCount))) + (DelY * Angle2)
                         CenterYpos = (0.5 * (mvarY(1) + mvarY(mGoPipe.RealLink.PointsCount))) - (DelY * Angle1)
                     Else
                         ' LineY is the chord's Y at the midpoint's X. Comparing it with the
                         ' midpoint's own Y tells which side of the chord the bent pipe lies on,
                         ' and the sign of the offset flips with it.
-                        LineY = mvarY(1) - (Xactual(1) * Slope) + (Xactual(PipeMidpoint) * Slope)
+                        LineY = mvarY(1) - (mvarX(1) * Slope) + (mvarX(PipeMidpoint) * Slope)
                         If mvarY(PipeMidpoint) < LineY Then
-                            CenterXpos = Xactual(PipeMidpoint) + (DelY * Angle2)
+                            CenterXpos = mvarX(PipeMidpoint) + (DelY * Angle2)
                             CenterYpos = mvarY(PipeMidpoint) - (DelY * Angle1)
                         Else
-                            CenterXpos = Xactual(PipeMidpoint) - (DelY * Angle2)
+                            CenterXpos = mvarX(PipeMidpoint) - (DelY * Angle2)
                             CenterYpos = mvarY(PipeMidpoint) + (DelY * Angle1)
                         End If
                     End If
@@ -574,7 +574,7 @@ Partial Friend Class CPipe
                     DistCOGtoMidLabelLength = 0.5 * (Math.Sqrt((LabelHeight ^ 2) + (LabelLength ^ 2))) + DistBeyondX1X2
 
                     '          slope from start of pipe to end of pipe
-                    Slope = (mvarY(1) - mvarY(mGoPipe.RealLink.PointsCount)) / (Xactual(1) - Xactual(mGoPipe.RealLink.PointsCount))
+                    Slope = (mvarY(1) - mvarY(mGoPipe.RealLink.PointsCount)) / (mvarX(1) - mvarX(mGoPipe.RealLink.PointsCount))
 
                     ' Angle from X-axis (from EndPos(1) to EndPos(GoPipelink.PointsCount))
                     Angle = Math.Atan(Math.Abs(Slope))
@@ -594,16 +594,16 @@ Partial Friend Class CPipe
 
                     If mGoPipe.RealLink.PointsCount = 2 Then
 
-                        CenterXpos = (0.5 * (Xactual(1) + Xactual(mGoPipe.RealLink.PointsCount))) - (DelY * Angle2)
+                        CenterXpos = (0.5 * (mvarX(1) + mvarX(mGoPipe.RealLink.PointsCount))) - (DelY * Angle2)
                         CenterYpos = (0.5 * (mvarY(1) + mvarY(mGoPipe.RealLink.PointsCount))) - (DelY * Angle1)
 
                     Else
-                        LineY = mvarY(1) - (Xactual(1) * Slope) + (Xactual(PipeMidpoint) * Slope)
+                        LineY = mvarY(1) - (mvarX(1) * Slope) + (mvarX(PipeMidpoint) * Slope)
                         If mvarY(PipeMidpoint) < LineY Then
-                            CenterXpos = Xactual(PipeMidpoint) - (DelY * Angle2)
+                            CenterXpos = mvarX(PipeMidpoint) - (DelY * Angle2)
                             CenterYpos = mvarY(PipeMidpoint) - (DelY * Angle1)
                         Else
-                            CenterXpos = Xactual(PipeMidpoint) + (DelY * Angle2)
+                            CenterXpos = mvarX(PipeMidpoint) + (DelY * Angle2)
                             CenterYpos = mvarY(PipeMidpoint) + (DelY * Angle1)
                         End If
                     End If
@@ -651,13 +651,13 @@ Partial Friend Class CPipe
 
                         If mGoPipe.RealLink.PointsCount = 2 Then
 
-                            LabelX = (0.5 * (Xactual(1) + Xactual(mGoPipe.RealLink.PointsCount))) + DistBeyondX1X2
+                            LabelX = (0.5 * (mvarX(1) + mvarX(mGoPipe.RealLink.PointsCount))) + DistBeyondX1X2
                             LabelY = (0.5 * (mvarY(1) + mvarY(mGoPipe.RealLink.PointsCount))) - LabelHeight
                         Else
-                            If Xactual(PipeMidpoint) < Xactual(1) Then
+                            If mvarX(PipeMidpoint) < mvarX(1) Then
                                 LabelY = mvarY(PipeMidpoint) - LabelHeight
                             Else
-                                LabelX = Xactual(PipeMidpoint) + DistBeyondX1X2
+                                LabelX = mvarX(PipeMidpoint) + DistBeyondX1X2
                                 LabelY = mvarY(PipeMidpoint) - LabelHeight
                             End If
                         End If
@@ -693,14 +693,14 @@ Partial Friend Class CPipe
                     If WSLabelDefaultLocation Then
                         If mGoPipe.RealLink.PointsCount = 2 Then
 
-                            LabelX = (0.5 * (Xactual(1) + Xactual(mGoPipe.RealLink.PointsCount)))
+                            LabelX = (0.5 * (mvarX(1) + mvarX(mGoPipe.RealLink.PointsCount)))
                             LabelY = (0.5 * (mvarY(1) + mvarY(mGoPipe.RealLink.PointsCount))) - LabelHeight
                         Else
-                            If Xactual(PipeMidpoint) < Xactual(1) Then
-                                LabelX = Xactual(PipeMidpoint)
+                            If mvarX(PipeMidpoint) < mvarX(1) Then
+                                LabelX = mvarX(PipeMidpoint)
                                 LabelY = mvarY(PipeMidpoint) - LabelHeight
                             Else
-                                LabelX = Xactual(PipeMidpoint) + DistBeyondX1X2
+                                LabelX = mvarX(PipeMidpoint) + DistBeyondX1X2
                                 LabelY = mvarY(PipeMidpoint) - LabelHeight
                             End If
                         End If
