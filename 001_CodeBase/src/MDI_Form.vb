@@ -514,11 +514,11 @@ Partial Public Class MDI_Form
     End Sub
 
     ''' <summary>
-    ''' While renumbering, the menus are off and the renumber page of the side panel is shown.
+    ''' While renumbering, the menu keeps the items EnableMenuToolbarItemsForRenumber gives and the
+    ''' renumber page of the side panel is shown.
     ''' </summary>
     Public Sub SetForRenumber(ByVal Renumbering As Boolean)
         EnableMenuToolbarItemsForRenumber(Not Renumbering)
-        ts_Main.Enabled = Not Renumbering
         FORMMDIControls.tbRenumber.PageVisible = Renumbering
         If Renumbering Then
             FORMMDIControls.tabTop.SelectedTabPage = FORMMDIControls.tbRenumber
