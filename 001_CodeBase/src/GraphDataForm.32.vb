@@ -199,6 +199,8 @@ Partial Friend Class GraphDataForm
         'reset the graph collections to track what graphs were graphed after regeneration of the graph
         'for formatting purposes
         FORMGraph.docGraphTiler.GraphsAndChildren.Clear()
+        ' The guide's pending auto-show would open it over the graph being made.
+        FORMGraph.Tim_GraphGuide.Stop()
         If FormGraphGuide Is Nothing Then
         Else
             FormGraphGuide.DeactivateGuide()

@@ -161,6 +161,10 @@ Partial Friend Class GraphForm
     <System.Diagnostics.DebuggerNonUserCode()> _
     Public Sub New()
         InitializeComponent()
+        ' Every command of the window routes its click to CommandClick.
+        For Each c As C1.Win.C1Command.C1Command In CType(Me.C1CommandHolder1.Commands, IEnumerable)
+            AddHandler c.Click, AddressOf CommandClick
+        Next
     End Sub
 
 End Class

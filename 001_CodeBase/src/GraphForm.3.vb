@@ -306,6 +306,11 @@ Partial Friend Class GraphForm
         pnlFont.SendToBack()
         pnlScale.SendToBack()
         pnlLegend.SendToBack()
+        ' Hidden until their command shows them.
+        pnlText.Visible = False
+        pnlFont.Visible = False
+        pnlScale.Visible = False
+        pnlLegend.Visible = False
         AnimationType = paramValEnum.paramValMaxMin
         ShowTime = False
 

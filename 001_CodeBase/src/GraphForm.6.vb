@@ -406,6 +406,13 @@ Partial Friend Class GraphForm
                 GraphSetFonts(GraphAreaEnum.YAxis2, New System.Drawing.Font(GraphAxisY2.Title.Font.FontFamily.Name, CType(tbL.Value, Single), GraphAxisY2.Title.Font.Style))
             Case "Header"
                 GraphSetFonts(GraphAreaEnum.Header, New System.Drawing.Font(GraphHeader.Font.FontFamily.Name, CType(tbL.Value, Single), GraphHeader.Font.Style))
+            Case "Graph"
+                ' The whole graph: the header, the axis titles and the legend take the size.
+                GraphSetFonts(GraphAreaEnum.Header, New System.Drawing.Font(GraphHeader.Font.FontFamily.Name, CType(tbL.Value, Single), GraphHeader.Font.Style))
+                GraphSetFonts(GraphAreaEnum.XAxis, New System.Drawing.Font(GraphAxisX.Title.Font.FontFamily.Name, CType(tbL.Value, Single), GraphAxisX.Title.Font.Style))
+                GraphSetFonts(GraphAreaEnum.YAxis, New System.Drawing.Font(GraphAxisY.Title.Font.FontFamily.Name, CType(tbL.Value, Single), GraphAxisY.Title.Font.Style))
+                GraphSetFonts(GraphAreaEnum.YAxis2, New System.Drawing.Font(GraphAxisY2.Title.Font.FontFamily.Name, CType(tbL.Value, Single), GraphAxisY2.Title.Font.Style))
+                GraphSetFonts(GraphAreaEnum.Legend, New System.Drawing.Font(GRA_Data.Legend.Font.FontFamily.Name, CType(tbL.Value, Single), GRA_Data.Legend.Font.Style))
 
         End Select
         lblFont.Text = CType(tbL.Value, String)

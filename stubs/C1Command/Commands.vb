@@ -196,6 +196,8 @@ Namespace C1.Win.C1Command
         Friend Overrides Function CreateItem(ByVal link As C1CommandLink, ByVal inMenu As Boolean) As ToolStripItem
             If Control Is Nothing Then Return MyBase.CreateItem(link, inMenu)
             If Control.Parent IsNot Nothing Then Control.Parent.Controls.Remove(Control)
+            ' A control kept hidden on its form until then is shown by its command.
+            Control.Visible = True
             Dim host As New ControlHost(Control, _size)
             ' Mono's finalizer would dispose the shown control on its own thread: only Dispose does.
             GC.SuppressFinalize(host)
