@@ -381,6 +381,8 @@ Friend Class AFTDiagram
     Private mPageNumber As Integer
     Private mCustomIndex As Integer
     Private mCustomRow As Integer
+    ' The first grid column of the band being printed (column 0 leads every band).
+    Private mCustomCol As Integer = 1
 
     ''' <summary>
     ''' Starts the next print run from the first page and the first queued object.
@@ -389,6 +391,7 @@ Friend Class AFTDiagram
         mPageNumber = 0
         mCustomIndex = 0
         mCustomRow = 0
+        mCustomCol = 1
     End Sub
 
     ''' <summary>
@@ -484,24 +487,35 @@ Friend Class AFTDiagram
                 y += h
             ElseIf TypeOf o Is C1.Win.C1FlexGrid.Classic.C1FlexGridClassic Then
                 Dim grd As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic = CType(o, C1.Win.C1FlexGrid.Classic.C1FlexGridClassic)
-                Dim Total As Single = 0
-                For c As Integer = 0 To grd.Cols - 1
-                    Total += Math.Max(0, grd.ColWidth(c))
-                Next
-                Dim f As Single = If(Total > Area.Width, Area.Width / Total, 1)
-                While mCustomRow < grd.Rows
-                    Dim h As Single = g.MeasureString("Xg", grd.Font).Height
-                    If y > Area.Top AndAlso y + h > Area.Bottom Then Exit Sub
-                    Dim x As Single = Area.Left
-                    For c As Integer = 0 To grd.Cols - 1
-                        Dim w As Single = Math.Max(0, grd.ColWidth(c)) * f
-                        If w > 0 Then g.DrawString(grd.TextMatrix(mCustomRow, c), grd.Font, Brushes.Black, New RectangleF(x, y, w, h))
-                        x += w
+                ' The columns keep their widths: those past the page width follow in further bands
+                ' of all the rows, each led by column 0, as PrinterMod's grid printing does.
+                Do
+                    Dim Band As New List(Of Integer) From {0}
+                    Dim BandWidth As Single = Math.Max(0, grd.ColWidth(0))
+                    For c As Integer = mCustomCol To grd.Cols - 1
+                        If Band.Count > 1 AndAlso BandWidth + Math.Max(0, grd.ColWidth(c)) > Area.Width Then Exit For
+                        Band.Add(c)
+                        BandWidth += Math.Max(0, grd.ColWidth(c))
                     Next
-                    y += h
-                    mCustomRow += 1
-                End While
-                mCustomRow = 0
+                    While mCustomRow < grd.Rows
+                        Dim h As Single = g.MeasureString("Xg", grd.Font).Height
+                        If y > Area.Top AndAlso y + h > Area.Bottom Then
+                            e.HasMorePages = True
+                            Exit Sub
+                        End If
+                        Dim x As Single = Area.Left
+                        For Each c As Integer In Band
+                            Dim w As Single = Math.Max(0, grd.ColWidth(c))
+                            If w > 0 Then g.DrawString(grd.TextMatrix(mCustomRow, c), grd.Font, Brushes.Black, New RectangleF(x, y, w, h))
+                            x += w
+                        Next
+                        y += h
+                        mCustomRow += 1
+                    End While
+                    mCustomRow = 0
+                    mCustomCol = Band.Last() + 1
+                Loop While mCustomCol < grd.Cols
+                mCustomCol = 1
             ElseIf TypeOf o Is Image Then
                 ' A picture (a graph) starts a page and fills what is left of it, scaled to fit with
                 ' its proportions kept.

@@ -397,7 +397,7 @@ Module PrinterMod
     ''' </summary>
     Public Sub AddText(ByVal txt As String, ByVal fnt As System.Drawing.Font, ByVal pd As CodeBase.AFTDiagram, ByVal pi As PrintInfo, ByVal newPage As Boolean)
 
-        Dim gt As New Label()
+        Dim gt As New System.Windows.Forms.Label()
         ' Every line of txt after the first begins with an extra space.
         gt.Text = txt.Replace(vbNewLine, vbNewLine & " ")
         gt.Font = fnt
@@ -410,7 +410,7 @@ Module PrinterMod
             If pi.Selected And pi.Show Then
                 If pi.Text <> "Model Reference Information" Then
                     ' this case includes tgrid cases
-                    Dim gt As New Label()
+                    Dim gt As New System.Windows.Forms.Label()
                     ' Only this leading blank line is tagged newPage = True. A section break
                     ' therefore comes before the heading, never between the heading and its body.
                     AddText(" ", fnt, pd, pi, True)
