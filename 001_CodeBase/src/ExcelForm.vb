@@ -169,6 +169,8 @@ Friend Class ExcelForm
 
     Private Sub GRD_Components_AfterEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles GRD_ExportObjs.AfterEdit
         GRD_ExportObjs.AutoSizeCols(2, 7, 20)
+        ' A typed cell (sheet, value or units cell) goes into ExcelExportObject, as a combo change does.
+        SaveExcelExportObj(ExcelExportModule.ExcelExportObject)
     End Sub
 
     Private Sub GRD_Components_BeforeEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles GRD_ExportObjs.BeforeEdit
@@ -1117,7 +1119,7 @@ Friend Class ExcelForm
 
 
             If res = DialogResult.OK Then
-                tb_ex_export.UserData = .FileName
+                tb_ex_export.UserData = IO.Path.GetDirectoryName(.FileName)
                 ' The export writes to the workbook named WorkBookFileName in the folder WorkBookPath.
                 ExcelExportObject.WorkBookPath = IO.Path.GetDirectoryName(.FileName)
                 ExcelExportObject.WorkBookFileName = IO.Path.GetFileName(.FileName)

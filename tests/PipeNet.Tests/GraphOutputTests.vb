@@ -277,4 +277,50 @@ Public Class GraphOutputTests
         Wb.Close(False)
     End Sub
 
+    ' The graph toolbar's Cross Hair button, on a profile graph of pipe 1, turns the chart's cross hair on.
+    <Fact>
+    Public Sub CrossHairButtonOfTheGraphToolbarTurnsTheCrossHairOn()
+        BuildTwoPressureModel()
+        FORMMDI.MNU_AnalysisRun()
+        FORMMDI.SetActiveForm(FormGraphTabber)
+        FORMMDIControls.tabTop.SelectedTabPage = FORMMDIControls.tbGraphList
+        With FORMGraphData
+            .tab_Specs.SelectedTabPage = .tab_Profile
+            .chklst_ProfilePipes.SetItemChecked(0, True)
+            .btn_Apply.PerformClick()
+        End With
+        Dim Button As ToolStripItem = FORMGraph.tsb_Graph_Results.Items.Cast(Of ToolStripItem)().First(Function(i) TypeOf i.Tag Is C1.Win.C1Command.C1CommandLink AndAlso CType(i.Tag, C1.Win.C1Command.C1CommandLink).Command Is FORMGraph.tb_gr_CrossHair)
+        Assert.Equal(DevExpress.Utils.DefaultBoolean.False, FORMGraph.GRA_Data.CrosshairEnabled)
+        Button.PerformClick()
+        Assert.Equal(DevExpress.Utils.DefaultBoolean.True, FORMGraph.GRA_Data.CrosshairEnabled)
+        Assert.Empty(Dialogs.Messages)
+    End Sub
+
+    ' The workbook picked first, then a link whose value cell is typed as C4: pipe 1's mass flow,
+    ' 0.0119 lbm/s, lands in C4 of that workbook.
+    <Fact>
+    Public Sub ExcelLinkWritesTheTypedValueCellOfTheWorkbookPickedFirst()
+        RunBranchModel()
+        Dim Book As String = TempFile("Typed.xlsx")
+        Dialogs.Answer(Of ExcelForm)(Sub(frm)
+                                         Dialogs.AnswerFile(Book)
+                                         frm.tb_ex_Path.PerformClick()
+                                         frm.tb_Ex_NewLink.PerformClick()
+                                         frm.GRD_ExportObjs.StartEditing(1, 4)
+                                         frm.CMB_ComponentEditor.SelectedIndex = frm.CMB_ComponentEditor.Items.Cast(Of Object).ToList().FindIndex(Function(i) i.ToString().StartsWith("Mass Flow Rate"))
+                                         GetType(ComboBox).GetMethod("OnDropDownClosed", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm.CMB_ComponentEditor, {EventArgs.Empty})
+                                         frm.GRD_ExportObjs.StartEditing(1, 6)
+                                         frm.GRD_ExportObjs.Editor.Text = "C4"
+                                         frm.GRD_ExportObjs.FinishEditing()
+                                         frm.tb_ex_export.PerformClick()
+                                         frm.Close()
+                                     End Sub)
+        FORMMDI.MNU_FileExportInput()
+        Dim Wb = New Microsoft.Office.Interop.Excel.Application().Workbooks.Open(Book)
+        Dim Sheet As Microsoft.Office.Interop.Excel.Worksheet = Wb.Worksheets("Sheet1")
+        Assert.Equal(PipeResults(1).Mdot, CDbl(Sheet.Range("C4").Value2), 6)
+        Assert.Null(Sheet.Range("A1").Value2)
+        Wb.Close(False)
+    End Sub
+
 End Class
