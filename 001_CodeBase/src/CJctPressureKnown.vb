@@ -917,17 +917,21 @@ Friend Class CJctPressureKnown
     End Sub
 
     ''' <summary>
-    ''' The pressure of the first transient table at the simulation time (time data only, not
-    ''' events): in the table's pressure units, or in percent of the steady pressure. A transient
-    ''' special condition or a table that doesn't vary keeps the steady pressure.
+    ''' The pressure of the first transient table at the simulation time, or, with events, of the
+    ''' table of the last event taken (the junction's TransEventFlag) from that event's time (none
+    ''' yet: the steady pressure): in the table's pressure units, or in percent of the steady
+    ''' pressure. A transient special condition or a table that doesn't vary keeps the steady
+    ''' pressure.
     ''' </summary>
     Public Sub TransientUpdate()
         Dim Value As Single
-        If TransientSpecialCondition <> 0 Or AbsoluteTime <> 0 Then Exit Sub
-        If Not mvarTransientData(0).YDataVaries(1) Then Exit Sub
-        Value = SolveMod.TransientTableValue(mvarTransientData(0), RepeatTransient(0))
+        Dim n As Integer
+        If TransientSpecialCondition <> 0 Then Exit Sub
+        If AbsoluteTime <> 0 Then n = JctObj(ParentJctIndex).TransEventFlag - 1
+        If n < 0 OrElse Not mvarTransientData(n).YDataVaries(1) Then Exit Sub
+        Value = SolveMod.TransientTableValue(mvarTransientData(n), RepeatTransient(n), JctObj(ParentJctIndex).EventStartTime)
         If PctDependentValues = 0 Then
-            PressureSolver = UNITS.ConvertPressure(Value, mvarTransientData(0).YUnits(1), "", -1)
+            PressureSolver = UNITS.ConvertPressure(Value, mvarTransientData(n).YUnits(1), "", -1)
         Else
             PressureSolver = mvarSteadyPressureSolver * Value / 100
         End If

@@ -413,6 +413,9 @@ Partial Friend Class CJctSpray
 
     End Sub
 
+    Public Sub TransientUpdate()
+    End Sub
+
     ''' <summary>
     ''' Sets the spray exit flow for the transient from the junction state.
     ''' </summary>

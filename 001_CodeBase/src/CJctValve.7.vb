@@ -285,12 +285,16 @@ Partial Friend Class CJctValve
 
     ''' <summary>
     ''' The loss value (in the valve's loss type: Cv, Kv or K) of the first transient table at the
-    ''' simulation time (time data only, not events), or its percent of the steady value.
+    ''' simulation time, or, with events, of the table of the last event taken (the junction's
+    ''' TransEventFlag) from that event's time (none yet: the steady value), or its percent of the
+    ''' steady value.
     ''' </summary>
     Public Sub TransientUpdate()
         Dim Value As Single
-        If Not TransientExists Or AbsoluteTime <> 0 Then Exit Sub
-        Value = SolveMod.TransientTableValue(mvarTransientData(0), RepeatTransient(0))
+        Dim n As Integer
+        If AbsoluteTime <> 0 Then n = JctObj(ParentJctIndex).TransEventFlag - 1
+        If Not TransientExists Or n < 0 Then Exit Sub
+        Value = SolveMod.TransientTableValue(mvarTransientData(n), RepeatTransient(n), JctObj(ParentJctIndex).EventStartTime)
         If PctDependentValues = 0 Then
             mvarSolverLossValue = Value
         Else

@@ -5,7 +5,6 @@ Partial Module JUNCTION
     ' Junction types (JctType numbers) this program does not have.
     Private Const jbasVFD As Integer = JunctionTypeEnum.MaxJctType + 1
     Private Const jbasPIDCtrlValve As Integer = JunctionTypeEnum.MaxJctType + 2
-    Private Const jbasBalVlv As Integer = JunctionTypeEnum.MaxJctType + 3
 
     ''' <summary>
     ''' Returns an empty string whenever slurry mode is off, whatever the type code. Codes outside 0
@@ -450,8 +449,9 @@ Partial Module JUNCTION
                 Exit Function
 
             Case eventEnum.eventValvePercentOpen
-                ' Qualifies if the model has any control, manual or balancing valve.
-                If QualifiedEventsOnly And Not ((NumberOfComponentTypes(JunctionTypeEnum.CONTROL_VALVE) > 0) Or (NumberOfComponentTypes(JunctionTypeEnum.VALVE) > 0) Or (NumberOfComponentTypes(jbasBalVlv) > 0)) Then Exit Function
+                ' Qualifies if the model has any control or manual valve (this program has no
+                ' balancing valve).
+                If QualifiedEventsOnly And Not ((NumberOfComponentTypes(JunctionTypeEnum.CONTROL_VALVE) > 0) Or (NumberOfComponentTypes(JunctionTypeEnum.VALVE) > 0)) Then Exit Function
                 GetEventText = "Valve Open Percent"
                 Exit Function
 

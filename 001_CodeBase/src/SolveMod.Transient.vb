@@ -30,12 +30,15 @@ Partial Module SolveMod
     End Function
 
     ''' <summary>
-    ''' Solves the initial steady state (the network as BuildNetwork left it), creates the
-    ''' transient output file and writes the start as step 0, then steps from the start to the stop
-    ''' time by the time step (TransientControl): each junction's transient data are taken at the
-    ''' step's time (SetupTransientData once, TransientUpdate each step), the network is solved
-    ''' and every Frequency-th step written. The file is closed at the end; its name is the active
-    ''' scenario's TransientOutputFileName.
+    ''' Sets the junctions up for the time simulation (their events in solver units,
+    ''' SetupInitialSolverData of the transient type, then SetupTransientData), solves the initial
+    ''' state with the junctions' transient data taken at the start time, creates the transient
+    ''' output file and writes the start as step 0, then steps from the start to the stop time by
+    ''' the time step (TransientControl): each junction's transient data are taken at the step's
+    ''' time (TransientUpdate), the network is solved and every Frequency-th step written. After
+    ''' each solution the junctions' events are checked (CheckJctEvents). The file is closed at the
+    ''' end, also when a step stops on an error; its name is the active scenario's
+    ''' TransientOutputFileName.
     ''' </summary>
     Private Sub SolveTransient(ByVal ShowProgress As Boolean, ByRef Msg As String)
         Dim TimeStep As Integer
@@ -54,14 +57,23 @@ Partial Module SolveMod
             If .Frequency < 1 Then .Frequency = 1
         End With
 
+        Call SetupBasicInternalJctArrays(analysisTypeEnum.analysisTypeTransientXTS)
         For j = 1 To MaxJctIndex
             If JctObj(j) IsNot Nothing Then JctObj(j).SetupTransientData()
         Next j
 
         TransientTimeSeconds = TransientControl.StartTimeSeconds
+        For j = 1 To MaxJctIndex
+            If JctObj(j) IsNot Nothing Then JctObj(j).TransientUpdate()
+        Next j
+        If Not BuildNetwork(Msg) Then
+            SolverError = SolverErrorEnum.NETWORK_ERROR
+            Exit Sub
+        End If
         Call SolveNetwork(ShowProgress)
         If SolverError <> SolverErrorEnum.NO_ERRORS Then Exit Sub
         Call StoreResults()
+        Call CheckJctEvents()
 
         TransOutFile.CreateAndOpenFile()
         If SolverError <> SolverErrorEnum.NO_ERRORS Then
@@ -70,24 +82,136 @@ Partial Module SolveMod
         End If
         TransOutFile.WriteCurrentOutput()
 
-        For TimeStep = 1 To TransientControl.TotalTimeSteps
-            TransientTimeSeconds = TransientControl.StartTimeSeconds + TimeStep * TransientControl.TimeStepSeconds
-            If ShowProgress Then FORMIterate.LBL_Title.Text = "Time simulation: step " & ToSTR(TimeStep) & " of " & ToSTR(TransientControl.TotalTimeSteps)
-            For j = 1 To MaxJctIndex
-                If JctObj(j) IsNot Nothing Then JctObj(j).TransientUpdate()
-            Next j
-            If Not BuildNetwork(Msg) Then
-                SolverError = SolverErrorEnum.NETWORK_ERROR
-                Exit For
-            End If
-            Call SolveNetwork(ShowProgress)
-            If SolverError <> SolverErrorEnum.NO_ERRORS Then Exit For
-            Call StoreResults()
-            If TimeStep Mod TransientControl.Frequency = 0 Then TransOutFile.WriteCurrentOutput()
-        Next TimeStep
-
-        TransOutFile.CloseFile()
+        Try
+            For TimeStep = 1 To TransientControl.TotalTimeSteps
+                TransientTimeSeconds = TransientControl.StartTimeSeconds + TimeStep * TransientControl.TimeStepSeconds
+                If ShowProgress Then FORMIterate.LBL_Title.Text = "Time simulation: step " & ToSTR(TimeStep) & " of " & ToSTR(TransientControl.TotalTimeSteps)
+                For j = 1 To MaxJctIndex
+                    If JctObj(j) IsNot Nothing Then JctObj(j).TransientUpdate()
+                Next j
+                If Not BuildNetwork(Msg) Then
+                    SolverError = SolverErrorEnum.NETWORK_ERROR
+                    Exit For
+                End If
+                Call SolveNetwork(ShowProgress)
+                If SolverError <> SolverErrorEnum.NO_ERRORS Then Exit For
+                Call StoreResults()
+                Call CheckJctEvents()
+                If TimeStep Mod TransientControl.Frequency = 0 Then TransOutFile.WriteCurrentOutput()
+            Next TimeStep
+        Finally
+            TransOutFile.CloseFile()
+        End Try
     End Sub
+
+    ''' <summary>
+    ''' After each solution of a time simulation: a junction whose transient data start on events
+    ''' (a single or dual event) takes the event it awaits when that event holds on the solved
+    ''' state (EventMet): TransEventFlag counts it (1 the first event, 2 the second), EventStartTime
+    ''' and TimeLastEvent become this time, and from the next step its TransientUpdate runs that
+    ''' event's table from this time. A single event is taken once; a dual one awaits its second
+    ''' event after the first, and a cyclic one its first again after the second.
+    ''' </summary>
+    Private Sub CheckJctEvents()
+        Dim j, n As Integer
+
+        For j = 1 To MaxJctIndex
+            If JctObj(j) Is Nothing Then Continue For
+            With JctObj(j)
+                If Not .JctHasEvents Or .AbsoluteTime < TransientTypeEnum.TransientTypeSingleEvent Or .TransEventFlag < 0 Then Continue For
+                If .AbsoluteTime = TransientTypeEnum.TransientTypeSingleEvent And .TransEventFlag >= 1 Then Continue For
+                If .AbsoluteTime = TransientTypeEnum.TransientTypeDualEventSequential And .TransEventFlag >= 2 Then Continue For
+                n = .TransEventFlag Mod 2
+                If EventMet(j, n) Then
+                    .TransEventFlag = n + 1
+                    .EventStartTime = TransientTimeSeconds
+                    .TimeLastEvent = TransientTimeSeconds
+                End If
+            End With
+        Next j
+    End Sub
+
+    ''' <summary>
+    ''' True when event n (0 the first, 1 the second) of junction j holds on the solved state: the
+    ''' value of its parameter in solver units (the simulation time; the time since the junction's
+    ''' last event; a pipe's static or stagnation pressure, volumetric flow or velocity at its
+    ''' inlet or outlet, or its mass flow; the static or stagnation pressure difference across a
+    ''' junction or between two pipes' locations; a spray's outflow; a tank's pressure) compared
+    ''' with EventValueSolver by the event's operator (Equal To within 0.1 %). Events on a valve's
+    ''' state or opening or a compressor's speed, which the solver does not give, never hold.
+    ''' </summary>
+    Private Function EventMet(ByVal j As Integer, ByVal n As Integer) As Boolean
+        Dim Value As Double
+        Dim Target As Double
+        Dim Obj As Integer
+
+        With JctObj(j)
+            Obj = .EventFirstObjectIndex(n)
+            Select Case .EventParameter(n)
+                Case eventEnum.eventTime
+                    Value = TransientTimeSeconds
+                Case eventEnum.eventTimeDiff
+                    Value = TransientTimeSeconds - .TimeLastEvent
+                Case eventEnum.eventStaticPressure, eventEnum.eventStagPressure, eventEnum.eventMassFlow, eventEnum.eventVolFlow, eventEnum.eventVelocity
+                    If Obj <= 0 Then Return False
+                    Value = PipeEventValue(.EventParameter(n), Obj, .EventFirstLocation(n))
+                Case eventEnum.eventPipeDiffPress, eventEnum.eventPipeDiffStagPress
+                    If Obj <= 0 Or .EventSecondObjectIndex(n) <= 0 Then Return False
+                    Value = PipeEventValue(.EventParameter(n), Obj, .EventFirstLocation(n)) - PipeEventValue(.EventParameter(n), .EventSecondObjectIndex(n), .EventSecondLocation(n))
+                Case eventEnum.eventJctDiffPress, eventEnum.eventJctDiffStagPress, eventEnum.eventSprayOutflow, eventEnum.eventReservoirSurfacePressure
+                    If Obj <= 0 Then Return False
+                    With JctResults(Obj)
+                        Select Case JctObj(j).EventParameter(n)
+                            Case eventEnum.eventJctDiffPress
+                                Value = .PStaticIn - .PStaticOut
+                            Case eventEnum.eventJctDiffStagPress
+                                Value = .PStagIn - .PStagOut
+                            Case eventEnum.eventSprayOutflow
+                                Value = SafeDiv(.MdotThru, .RhoIn)
+                            Case Else
+                                Value = .PStagIn
+                        End Select
+                    End With
+                Case Else
+                    Return False
+            End Select
+            Target = .EventValueSolver(n)
+            Select Case .EventOperator(n)
+                Case 0
+                    Return Value > Target
+                Case 1
+                    Return Value >= Target
+                Case 2
+                    Return Math.Abs(Value - Target) <= 0.001 * Math.Abs(Target)
+                Case 3
+                    Return Value <= Target
+                Case 4
+                    Return Value < Target
+            End Select
+        End With
+        Return False
+    End Function
+
+    ''' <summary>
+    ''' A pipe's value for an event on it, in solver units: the static (a static pressure event or
+    ''' difference) or stagnation pressure, the volumetric flow or the velocity at its inlet
+    ''' (Location 1) or outlet (2), or its mass flow.
+    ''' </summary>
+    Private Function PipeEventValue(ByVal EventParameter As Integer, ByVal PipeIndex As Integer, ByVal Location As Integer) As Double
+        With PipeResults(PipeIndex)
+            Select Case EventParameter
+                Case eventEnum.eventStaticPressure, eventEnum.eventPipeDiffPress
+                    Return If(Location = 2, .PStatic2, .PStatic1)
+                Case eventEnum.eventStagPressure, eventEnum.eventPipeDiffStagPress
+                    Return If(Location = 2, .PStag2, .PStag1)
+                Case eventEnum.eventVolFlow
+                    Return SafeDiv(.Mdot, If(Location = 2, .Rho2, .Rho1))
+                Case eventEnum.eventVelocity
+                    Return If(Location = 2, .Vel2, .Vel1)
+            End Select
+            Return .Mdot
+        End With
+    End Function
 
     ''' <summary>
     ''' After a time simulation the output window shows its time step slider at TimeStep (-1 or a
@@ -119,12 +243,13 @@ Partial Module SolveMod
     End Function
 
     ''' <summary>
-    ''' The value of a junction's transient table (first Y column) at the simulation time: the
-    ''' time in the table's own time units, held at the first and last values outside the table,
-    ''' and, for a table that repeats, counted again from its first time after its last.
+    ''' The value of a junction's transient table (first Y column) at the simulation time, counted
+    ''' from StartTime (seconds; the time of the event that started the table): the time in the
+    ''' table's own time units, held at the first and last values outside the table, and, for a
+    ''' table that repeats, counted again from its first time after its last.
     ''' </summary>
-    Friend Function TransientTableValue(ByVal Table As CRawDataSet, ByVal Repeat As Boolean) As Single
-        Dim Time As Single = TransientTimeSeconds
+    Friend Function TransientTableValue(ByVal Table As CRawDataSet, ByVal Repeat As Boolean, Optional ByVal StartTime As Single = 0) As Single
+        Dim Time As Single = TransientTimeSeconds - StartTime
         Dim FirstTime, Period As Single
 
         If UnitsExist(Table.XUnits) Then Time = Time * Convert_From_seconds(Table.XUnits)

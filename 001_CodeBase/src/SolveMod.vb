@@ -408,12 +408,12 @@ Module SolveMod
     End Function
 
     ''' <summary>
-    ''' Moves user input into solver units in every junction and pipe (SetupInitialSolverData)
+    ''' Moves user input into solver units in every junction and pipe (SetupInitialSolverData of
+    ''' SolverType; the time simulation passes its own type, which sets the junctions' events up)
     ''' and sizes the junction arrays of the solver, keeping any pump curve constants already set.
     ''' </summary>
-    Public Sub SetupBasicInternalJctArrays()
+    Public Sub SetupBasicInternalJctArrays(Optional ByVal SolverType As analysisTypeEnum = analysisTypeEnum.analysisTypeSteady)
         Dim i As Integer
-        Dim SolverType As analysisTypeEnum = analysisTypeEnum.analysisTypeSteady
 
         If ConductivityObj Is Nothing Then ConductivityObj = New CMatInsThermalProps
 

@@ -151,6 +151,65 @@ Public Class TransientTests
         Assert.Equal({16.0, 14.7}, Pressures(), New ToleranceComparer)
     End Sub
 
+    ''' <summary>The mass flows of pipe PipeTag at the written steps (from 1), read back as the graphs read them.</summary>
+    Private Shared Function WrittenFlows(ByVal PipeTag As Integer) As Single()
+        Dim NumPoints As Integer
+        Dim Flows() As Single = Nothing
+        Dim Times() As Single = Nothing
+        TransOutFile.OpenFile(False, -1, False)
+        TransOutFile.GetRangeValues(TransObjTypeEnum.TransObjTypePipe, PipeIndexFromTag(PipeTag), PipeOutputParameters.OUT_PIPE_MDOT, NumPoints, Flows, 0, 1, -1, -1, "None", True, False, Times)
+        TransOutFile.CloseFile(False)
+        ReDim Preserve Flows(NumPoints)
+        Return Flows
+    End Function
+
+    ''' <summary>Pipe Tag from junction FromTag to junction ToTag, as narrow as pipe 1.</summary>
+    Private Shared Sub AddNarrowPipe(ByVal Tag As Integer, ByVal FromTag As Integer, ByVal ToTag As Integer, ByVal LengthFt As Single)
+        Assert.Equal("", New AFTAPI.AFTAPIService().AFTAPIAddPipe(Tag, FromTag, ToTag))
+        AutoConnectAll(False)
+        With PipeObj(PipeIndexFromTag(Tag))
+            .LengthUnits = "feet"
+            .AddLengthSegment(LengthFt)
+            .IDUnits = "feet"
+            .ID = 0.01
+            .IsPipeDefined(True)
+        End With
+    End Sub
+
+    ' A spray nozzle J3 (Cd 0.6 of 2E-6 ft2, exit 14.7 psia) fed from J1 by pipe 2 (as pipe 1).
+    ' Each step: pipe 2 laminar, mdot = 1.1510E-11 (P1^2 - Pa^2) (lbf/ft2; mu = 1.2185E-5, R =
+    ' 53.353), the nozzle Pa - 14.7 psia = K (mdot/A)^2 / (2 rho_a gc) with K = (A/CdA)^2 = 4283.7
+    ' and rho_a = Pa/RT, solved by bisection on Pa: 3.5433E-5 lbm/s at 0 s, 2.2324E-5 at 0.5 s and
+    ' 8.9647E-6 at 1 s.
+    <Fact>
+    Public Sub TimeSimulationWithASprayRunsEachStep()
+        BuildFallingPressureModel()
+        Assert.Equal("", New AFTAPI.AFTAPIService().AFTAPIAddJctByCoords(JunctionTypeEnum.SPRAY, 3, 100, 300))
+        AddNarrowPipe(2, 1, 3, 1000)
+        Dialogs.Answer(Of SprayForm)(Sub(f)
+                                         f.OPT_Geometry_SprayNozzle.Checked = True
+                                         f.OPT_Loss_CdSpray.Checked = True
+                                         f.TXT_Loss.Text = "0.6"
+                                         f.TXT_FlowArea.Text = "0.000002"
+                                         f.CMB_FlowAreaUnits.Text = "feet2"
+                                         f.TXT_BackPressure.Text = "14.7"
+                                         f.CMB_BackPressureUnits.Text = "psia"
+                                         f.BTN_OK.PerformClick()
+                                     End Sub)
+        FORMWorkspace.WorkspaceJctIndex = JctIndexFromTag(3)
+        OpenSpecWindow()
+        SetTimes(0.1, 1)
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.Empty(Dialogs.Messages)
+        Dim Flows() As Single = WrittenFlows(2)
+        Assert.Equal(11, Flows.Length - 1)
+        For Each Hand As Double() In {New Double() {1, 0.000035433}, New Double() {6, 0.000022324}, New Double() {11, 0.0000089647}}
+            Assert.InRange(Flows(CInt(Hand(0))), Hand(1) * 0.99, Hand(1) * 1.01)
+        Next
+    End Sub
+
     ''' <summary>Pressures equal to 0.005 psi.</summary>
     Private Class ToleranceComparer
         Implements IEqualityComparer(Of Double)
