@@ -52,6 +52,8 @@ Friend Class CJctBranch
     Private mvarEventFirstObject(1) As Integer
     Private mvarEventSecondLocation(1) As Integer
     Private mvarEventSecondObject(1) As Integer
+    Private mvarEventFirstObjectIndex(1) As Integer
+    Private mvarEventSecondObjectIndex(1) As Integer
     Private mvarTransientSpecialCondition As Integer
     Private mvarOptimizeFlag As Integer
     Public JctCostDBDesc As String
@@ -304,6 +306,23 @@ Friend Class CJctBranch
         End Get
         Set(ByVal Value As Integer)
             mvarEventSecondObject(Index) = Value
+        End Set
+    End Property
+    ' The events' objects as indices, set by the time simulation's set-up (CJctCommon).
+    Public Property EventFirstObjectIndex(ByVal Index As Integer) As Integer
+        Get
+            EventFirstObjectIndex = mvarEventFirstObjectIndex(Index)
+        End Get
+        Set(ByVal Value As Integer)
+            mvarEventFirstObjectIndex(Index) = Value
+        End Set
+    End Property
+    Public Property EventSecondObjectIndex(ByVal Index As Integer) As Integer
+        Get
+            EventSecondObjectIndex = mvarEventSecondObjectIndex(Index)
+        End Get
+        Set(ByVal Value As Integer)
+            mvarEventSecondObjectIndex(Index) = Value
         End Set
     End Property
 

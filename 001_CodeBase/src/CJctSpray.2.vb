@@ -925,6 +925,23 @@ ExitRoutine:
             mvarEventSecondObject(Index) = Value
         End Set
     End Property
+    ' The events' objects as indices, set by the time simulation's set-up (CJctCommon).
+    Public Property EventFirstObjectIndex(ByVal Index As Integer) As Integer
+        Get
+            EventFirstObjectIndex = mvarEventFirstObjectIndex(Index)
+        End Get
+        Set(ByVal Value As Integer)
+            mvarEventFirstObjectIndex(Index) = Value
+        End Set
+    End Property
+    Public Property EventSecondObjectIndex(ByVal Index As Integer) As Integer
+        Get
+            EventSecondObjectIndex = mvarEventSecondObjectIndex(Index)
+        End Get
+        Set(ByVal Value As Integer)
+            mvarEventSecondObjectIndex(Index) = Value
+        End Set
+    End Property
     ' Stored as an Integer, True as -1.
     Public Property RepeatTransient(ByVal Index As Integer) As Boolean
         Get

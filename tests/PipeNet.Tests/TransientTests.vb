@@ -210,6 +210,62 @@ Public Class TransientTests
         Next
     End Sub
 
+    ' A valve J3 (K 5000) between pipes 2 and 3 (each as pipe 1 but 500 ft) from J1 to J2, whose
+    ' K table (0 s 5000, 0.2 s 50000) starts when pipe 1's flow falls below 2.7E-5 lbm/s: 2.9230E-5
+    ' at 0.4 s, 2.5755E-5 at 0.5 s, so the table runs from 0.5 s. Each step: pipes 2 and 3 laminar,
+    ' mdot = 2.3020E-11 (P^2 - P'^2) each, the valve dP = K (mdot/A)^2 / (2 rho_in gc) at its inlet
+    ' density, solved by bisection on mdot: 2.4440E-5 lbm/s at 0.4 s (K 5000), 1.3929E-5 at 0.6 s
+    ' (K 27500) and 9.1455E-6 at 0.8 s (K 50000).
+    <Fact>
+    Public Sub ValveTableStartsWhenAPipesFlowFallsBelowItsEventValue()
+        BuildFallingPressureModel()
+        Assert.Equal("", New AFTAPI.AFTAPIService().AFTAPIAddJctByCoords(JunctionTypeEnum.VALVE, 3, 250, 300))
+        AddNarrowPipe(2, 1, 3, 500)
+        AddNarrowPipe(3, 3, 2, 500)
+        With JctObj(JctIndexFromTag(3))
+            .JValve.LossType = 1
+            .JValve.LossValueUser = 5000
+            .JValve.AddTransientData(0, 0, 5000)
+            .JValve.AddTransientData(0, 0.2, 50000)
+            .JValve.AbsoluteTime = TransientTypeEnum.TransientTypeSingleEvent
+            .JValve.EventParameter(0) = eventEnum.eventMassFlow
+            .JValve.EventOperator(0) = 4
+            .JValve.EventValue(0) = 0.000027
+            .JValve.EventValueUnits(0) = "lbm/sec"
+            .JValve.EventFirstObject(0) = 1
+            .JValve.EventFirstLocation(0) = 1
+            .IsJctDefined(False, False)
+        End With
+        SetModelStatus(False, True, False)
+        SetTimes(0.1, 1)
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.Empty(Dialogs.Messages)
+        Dim Flows() As Single = WrittenFlows(2)
+        For Each Hand As Double() In {New Double() {5, 0.00002444}, New Double() {7, 0.000013929}, New Double() {9, 0.0000091455}}
+            Assert.InRange(Flows(CInt(Hand(0))), Hand(1) * 0.99, Hand(1) * 1.01)
+        Next
+    End Sub
+
+    ' Started at 0.5 s, the run's first step is solved with the upstream pressure of that time (18
+    ' psia), not the steady 20 psia: the written steps are those of 0.5 to 1 s.
+    <Fact>
+    Public Sub TimeSimulationStartedLaterTakesTheTablesAtItsStart()
+        BuildFallingPressureModel()
+        SetTimes(0.1, 1)
+        TransientControl.StartTime = 0.5
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Dim Flows() As Single = WrittenFlows(1)
+        Assert.Equal(6, Flows.Length - 1)
+        For Each i As Integer In {1, 3, 6}
+            Dim Time As Double = 0.5 + 0.1 * (i - 1)
+            Assert.InRange(Flows(i), HandMassFlow(Time) * 0.99, HandMassFlow(Time) * 1.01)
+        Next
+    End Sub
+
     ''' <summary>Pressures equal to 0.005 psi.</summary>
     Private Class ToleranceComparer
         Implements IEqualityComparer(Of Double)
