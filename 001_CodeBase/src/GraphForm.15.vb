@@ -320,7 +320,8 @@ Partial Friend Class GraphForm
         If SliderStep > sld_AnimateTime.Maximum Then SliderStep = sld_AnimateTime.Maximum
         If sld_AnimateTime.Value <> SliderStep Then sld_AnimateTime.Value = SliderStep
         CurrentStep = SliderStep * Math.Max(TransientControl.Frequency, 1)
-        CurrentTime = CurrentStep * TransientControl.TimeStep + TransientControl.StartTime
+        CurrentTime = TransientControl.StartTimeSeconds + CurrentStep * TransientControl.TimeStepSeconds
+        If UnitsExist(TransientControl.TimeUnits) Then CurrentTime = CurrentTime * Convert_From_seconds(TransientControl.TimeUnits)
         LBL_Time.Text = CurrentTime.ToString("N" & TimeLabelDecimals) & " " & TransientControl.TimeUnits
         LBL_TimeStep.Text = CStr(CurrentStep)
         Try
