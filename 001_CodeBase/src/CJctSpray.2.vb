@@ -413,6 +413,9 @@ Partial Friend Class CJctSpray
 
     End Sub
 
+    Public Sub TransientUpdate()
+    End Sub
+
     ''' <summary>
     ''' Sets the spray exit flow for the transient from the junction state.
     ''' </summary>
@@ -920,6 +923,23 @@ ExitRoutine:
         End Get
         Set(ByVal Value As Integer)
             mvarEventSecondObject(Index) = Value
+        End Set
+    End Property
+    ' The events' objects as indices, set by the time simulation's set-up (CJctCommon).
+    Public Property EventFirstObjectIndex(ByVal Index As Integer) As Integer
+        Get
+            EventFirstObjectIndex = mvarEventFirstObjectIndex(Index)
+        End Get
+        Set(ByVal Value As Integer)
+            mvarEventFirstObjectIndex(Index) = Value
+        End Set
+    End Property
+    Public Property EventSecondObjectIndex(ByVal Index As Integer) As Integer
+        Get
+            EventSecondObjectIndex = mvarEventSecondObjectIndex(Index)
+        End Get
+        Set(ByVal Value As Integer)
+            mvarEventSecondObjectIndex(Index) = Value
         End Set
     End Property
     ' Stored as an Integer, True as -1.
