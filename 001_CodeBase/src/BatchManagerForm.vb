@@ -79,6 +79,10 @@ Friend Class BatchManagerForm
                 If ErrorFlag Or Not SolverConverged Then
                     LST_Log.Items.Add("  - The model did not solve.")
                 Else
+                    ' The output window's tables and print sections, from which the file is
+                    ' written, are built as after a single run.
+                    SolveMod.ViewResults(False, False, False, -1)
+                    FORMOutput.SetupPrintFormatting()
                     OutputName = IO.Path.ChangeExtension(ModelFile, ".dat")
                     SaveOutputFile(OutputName, PrimaryWindowEnum.OUTPUT_WINDOW)
                     LST_Log.Items.Add("  - Solved; output saved to " & OutputName)

@@ -919,9 +919,11 @@ Partial Module COMPDATA
         NPSHMinIndex = 9
         PresAirMinIndex = 10
         PresAirMaxIndex = 11
-        JctControlValveEquivLength = 12
-        JctGasFraction = 13
-        JctVelocityHead = 14
+        ' Junction output parameters the graph lists leave out: JctOutputParams holds none of
+        ' them, so they take ID 0, which no parameter of the table has.
+        JctControlValveEquivLength = 0
+        JctGasFraction = 0
+        JctVelocityHead = 0
     End Enum
 
     Public Enum PipeXOutputParamsEnum
@@ -945,9 +947,11 @@ Partial Module COMPDATA
     Public Enum PipeOutputParamsEnum
         NPSHAMinIndex = 1
         NPSHRMinIndex = 2
-        PipeJunctionVelocityHead = 3
-        PipeJunctionVelocityHead2 = 4
-        PipeWallStressSTG1 = 5
+        ' Pipe output parameters the graph lists leave out: PipeOutputParams holds none of them,
+        ' so they take ID 0, which no parameter of the table has.
+        PipeJunctionVelocityHead = 0
+        PipeJunctionVelocityHead2 = 0
+        PipeWallStressSTG1 = 0
     End Enum
 
     Public Enum SaveCopyingEnum

@@ -333,8 +333,9 @@ Public Class RENVEVIAPanelXpand
 
     ''' <summary>
     ''' Lays out the panels of Container: folded ones keep their header height, open ones their
-    ''' ExpandedHeight, and the open ones that fill the container share what height is left. With
-    ''' ExpandCollapsed the folded panels are opened first.
+    ''' ExpandedHeight, and the open ones that fill the container share what height is left; where
+    ''' none is set to fill it, every open panel takes a share. With ExpandCollapsed the folded
+    ''' panels are opened first.
     ''' </summary>
     Public Shared Sub ExpandAllPanels(ByVal Container As Control, ByVal ExpandCollapsed As Boolean)
         Dim Panels As New List(Of RENVEVIAPanelXpand)
@@ -349,10 +350,11 @@ Public Class RENVEVIAPanelXpand
         End If
         Dim Used As Integer = 0
         Dim Fillers As New List(Of RENVEVIAPanelXpand)
+        Dim AnyFills As Boolean = Panels.Exists(Function(x) x.mIsExpanded AndAlso x.mExpandToFillContainer)
         For Each c As Control In Container.Controls
             If Not c.Visible Then Continue For
             Dim p As RENVEVIAPanelXpand = TryCast(c, RENVEVIAPanelXpand)
-            If p IsNot Nothing AndAlso p.mIsExpanded AndAlso p.mExpandToFillContainer Then
+            If p IsNot Nothing AndAlso p.mIsExpanded AndAlso (p.mExpandToFillContainer OrElse Not AnyFills) Then
                 Fillers.Add(p)
             Else
                 If p IsNot Nothing Then p.SetHeight()

@@ -112,10 +112,10 @@ End Sub
 		Call Find_MaxMin_AbsoluteValues_In_Array(OutputsToGet, NumberOfPipes, mnOutputMin, mnOutputMax)
 
 
-		' Each typed grid's Row serves as a write cursor. It is set to the header row here and
-		' advanced by one before every write below, so the first row written is row 1. Tabs with a
-		' negative Tag have no grid of their own and are skipped. Grid 0 is reset only through a
-		' tab tagged 0.
+		' Grid 0's Row serves as a write cursor. It is set to the header row here and advanced by
+		' one before every write below, so the first row written is row 1. Tabs with a negative
+		' Tag have no grid of their own and are skipped. Grid 0 is reset only through a tab
+		' tagged 0.
 		For x = 0 To FORMOutput.TAB_JunctionOutput.TabPages.Count - 1
 			nJctType = CInteger(CStr(FORMOutput.TAB_JunctionOutput.TabPages.Item(x).Tag), False)
 			If nJctType >= 0 Then
@@ -144,10 +144,10 @@ End Sub
 			End With
 
 
-			' The junction's typed grid gets the same text at its next row. This requires that
-			' grid to list its junctions in the same order as grid 0.
+			' The junction's typed grid gets the same text at the row whose RowData is that
+			' junction: after a sort grid 0 lists the junctions in another order.
 			With FORMOutput.GRDLST_JunctionOutput(JctObj(nColIndex).JctType)
-				.Row = .Row + 1
+				.Row = GridRowForObjIndex(FORMOutput.GRDLST_JunctionOutput(JctObj(nColIndex).JctType), nColIndex, 1)
 				.TextMatrix(.Row, nLastDisplayCol) = sItemString
 			End With
 

@@ -170,6 +170,29 @@ Public Class GraphOutputTests
         Assert.Equal("1,2,3,4", Numbers())
     End Sub
 
+    ' Sorted by static pressure in (4, 3, 2, 1), then P Stag. In changed to kPa: the Assigned
+    ' Pressure page's junction 1 shows 16 psia x 6.8948 = 110.3 kPa, junction 4 14.7 x 6.8948 = 101.4.
+    <Fact>
+    Public Sub UnitChangeAfterASortWritesEachJunctionsRowOfItsTypedPage()
+        RunBranchModel()
+        FORMMDI.SetActiveForm(FORMOutput)
+        Dim Grid As RENVEVIAGrid = FORMOutput.GRDLST_JunctionOutput(0)
+        ClickCell(Grid, 1, ColumnOf(Grid, "P Static In"))
+        FORMMenus.tb_Output_SortOutput.PerformClick()
+        Dim Col As Integer = ColumnOf(Grid, "P Stag. In")
+        Dialogs.Answer(Of UnitChangeForm)(Sub(frm)
+                                              frm.LST_Units.SelectedIndex = frm.LST_Units.Items.Cast(Of Object).ToList().FindIndex(Function(u) u.ToString() = "kPa")
+                                              frm.BTN_OK.PerformClick()
+                                          End Sub)
+        ClickCell(Grid, 0, Col)
+        Grid.GetType().GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Grid, {EventArgs.Empty})
+        With FORMOutput.GRDLST_JunctionOutput(JunctionTypeEnum.PRESSURE_KNOWN)
+            Dim Row = Function(Jct As String) Enumerable.Range(1, .Rows - 1).First(Function(r) .TextMatrix(r, 0) = Jct)
+            Assert.Equal(110.3, CDbl(.TextMatrix(Row("1"), Col)), 1)
+            Assert.Equal(101.4, CDbl(.TextMatrix(Row("4"), Col)), 1)
+        End With
+    End Sub
+
     <Fact>
     Public Sub CopyWithTheOutputWindowActiveCopiesTheTableInFocus()
         RunBranchModel()
@@ -197,6 +220,26 @@ Public Class GraphOutputTests
         Next
         ' Pipe 3 leaves the branch (15.08 psia) for the 14.7 psia outlet.
         Assert.Contains(IO.File.ReadAllLines(OutFile), Function(l) l.TrimStart().StartsWith("3 ") AndAlso l.Contains("14.7000"))
+    End Sub
+
+    ' The two-pressure model (14.8 and 14.7 psia) saved and run as a batch: its .dat holds the
+    ' pipe table, the pipe's row with its 0.1 psid stagnation pressure drop, and the junctions.
+    <Fact>
+    Public Sub BatchRunWritesTheOutputTablesToTheDatFile()
+        BuildTwoPressureModel()
+        Dim ModelFile As String = TempFile("BatchTables.aro")
+        Dialogs.AnswerFile(ModelFile)
+        FORMMDI.MNU_FileSaveAs()
+        Dialogs.Answer(Of BatchManagerForm)(Sub(frm)
+                                                frm.LST_Models.Items.Add(ModelFile)
+                                                frm.BTN_Run.PerformClick()
+                                                frm.BTN_Close.PerformClick()
+                                            End Sub)
+        FORMMDI.MNU_FileBatch()
+        Dim Lines As String() = IO.File.ReadAllLines(IO.Path.ChangeExtension(ModelFile, ".dat"))
+        Assert.Contains(Lines, Function(l) l.StartsWith("*** Pipe Output Table"))
+        Assert.Contains(Lines, Function(l) l.TrimStart().StartsWith("1 ") AndAlso l.Contains("0.1000"))
+        Assert.Contains(Lines, Function(l) l.TrimStart().StartsWith("2 ") AndAlso l.Contains("14.7000"))
     End Sub
 
     ' Mass flow along pipes 1 and 2: 0.0119 lbm/s over the first 1000 ft, 0.0031 lbm/s over the next.
@@ -234,6 +277,25 @@ Public Class GraphOutputTests
         Assert.Equal(PipeResults(2).Mdot, Points.Last().Values(0), 5)
         FORMMenus.tb_gr_Load.PerformClick()
         Assert.Empty(Dialogs.Messages)
+    End Sub
+
+    ' The pipes' and junctions' parameters of Graph Results' solution graphs.
+    <Fact>
+    Public Sub SolutionGraphParameterListsHoldMassFlowAndJunctionTemperatures()
+        RunBranchModel()
+        FORMMDI.SetActiveForm(FormGraphTabber)
+        FORMMDIControls.tabTop.SelectedTabPage = FORMMDIControls.tbGraphList
+        With FORMGraphData
+            .tab_Specs.SelectedTabPage = .tab_Solutions
+            Dim Names = Function() .chklst_SolutionsParameters.Items.Cast(Of Object).Select(Function(i) .chklst_SolutionsParameters.GetItemText(i)).ToList()
+            .cmb_SolutionsParameter.SelectedIndex = 0
+            .cmb_SolutionsComponentsFilter.SelectedIndex = 0
+            Assert.Contains("Mass Flow Rate", Names())
+            Assert.Contains("Velocity Inlet", Names())
+            .cmb_SolutionsComponentsFilter.SelectedIndex = 1
+            Assert.Contains("Temperature Static Inlet", Names())
+            Assert.Contains("Temperature Stagnation Inlet", Names())
+        End With
     End Sub
 
     ' Three pipes of 0.1 ft: 1000 + 1000 + 700 = 2700 ft, two of 1000 ft and one of 700 ft.
