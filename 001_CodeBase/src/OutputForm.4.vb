@@ -154,6 +154,8 @@ Partial Friend Class OutputForm
 		End If
 		SetupPrintFormatting()
 		lbltop.BackColor = TAB_GeneralOutput.TabAreaBackColor
+		' Shown, the open panels share the window's height as after a resize.
+		RENVEVIAPanelXpand.ExpandAllPanels(pnlTabs, False)
 	End Sub
 
 	Private Sub Form_Resize(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs) Handles Me.Resize

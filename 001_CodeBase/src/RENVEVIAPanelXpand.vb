@@ -156,7 +156,7 @@ Public Class RENVEVIAPanelXpand
             If mHeaderBar IsNot Nothing Then PlaceHeader()
             SetHeight()
             Invalidate()
-            If Parent IsNot Nothing Then ExpandAllPanels(Parent, False)
+            If Parent IsNot Nothing Then ExpandAllPanels(Parent, False, False)
             If Changed Then
                 If value Then RaiseEvent PanelExpanded(Me) Else RaiseEvent PanelContracted(Me)
             End If
@@ -332,12 +332,22 @@ Public Class RENVEVIAPanelXpand
     End Sub
 
     ''' <summary>
-    ''' Lays out the panels of Container: folded ones keep their header height, open ones their
-    ''' ExpandedHeight, and the open ones that fill the container share what height is left; where
-    ''' none is set to fill it, every open panel takes a share. With ExpandCollapsed the folded
-    ''' panels are opened first.
+    ''' Lays out the panels of Container for the window that holds them: folded ones keep their
+    ''' header height and the open ones share the container's height (where some are set to fill
+    ''' it, those share what height is left). With ExpandCollapsed the folded panels are opened
+    ''' first.
     ''' </summary>
     Public Shared Sub ExpandAllPanels(ByVal Container As Control, ByVal ExpandCollapsed As Boolean)
+        ExpandAllPanels(Container, ExpandCollapsed, True)
+    End Sub
+
+    ''' <summary>
+    ''' Lays out the panels of Container: folded ones keep their header height, open ones their
+    ''' ExpandedHeight, and the open ones that fill the container share what height is left; with
+    ''' ShareOpen, where none is set to fill it, every open panel takes a share. With
+    ''' ExpandCollapsed the folded panels are opened first.
+    ''' </summary>
+    Private Shared Sub ExpandAllPanels(ByVal Container As Control, ByVal ExpandCollapsed As Boolean, ByVal ShareOpen As Boolean)
         Dim Panels As New List(Of RENVEVIAPanelXpand)
         For Each c As Control In Container.Controls
             If TypeOf c Is RENVEVIAPanelXpand AndAlso c.Visible Then Panels.Add(CType(c, RENVEVIAPanelXpand))
@@ -354,7 +364,7 @@ Public Class RENVEVIAPanelXpand
         For Each c As Control In Container.Controls
             If Not c.Visible Then Continue For
             Dim p As RENVEVIAPanelXpand = TryCast(c, RENVEVIAPanelXpand)
-            If p IsNot Nothing AndAlso p.mIsExpanded AndAlso (p.mExpandToFillContainer OrElse Not AnyFills) Then
+            If p IsNot Nothing AndAlso p.mIsExpanded AndAlso (p.mExpandToFillContainer OrElse (ShareOpen AndAlso Not AnyFills)) Then
                 Fillers.Add(p)
             Else
                 If p IsNot Nothing Then p.SetHeight()
@@ -362,7 +372,9 @@ Public Class RENVEVIAPanelXpand
             End If
         Next
         If Fillers.Count > 0 Then
-            Dim Share As Integer = Math.Max(0, (Container.DisplayRectangle.Height - Used) \ Fillers.Count)
+            ' The client height, not the DisplayRectangle, which in a scrolling container grows
+            ' with the panels' old heights.
+            Dim Share As Integer = Math.Max(0, (Container.ClientSize.Height - Container.Padding.Vertical - Used) \ Fillers.Count)
             For Each p As RENVEVIAPanelXpand In Fillers
                 p.Height = p.Limited(Math.Max(Share, p.HeaderSpace))
             Next

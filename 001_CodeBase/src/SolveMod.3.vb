@@ -65,10 +65,11 @@ Partial Module SolveMod
         FORMOutput.SetUpJunctionTables()
         Call FillOutputTable(FORMOutput.GRDLST_JunctionOutput(0), False)
         Call FORMOutput.CheckDesignAlerts()
-        ' ClearFormOutputCtrls hid the panels and took out the tab pages; the tables are shown again.
+        ' ClearFormOutputCtrls hid the panels and their splitters and took out the tab pages; the
+        ' tables are shown again.
         With FORMOutput
             .ShowLabelDirections(False)
-            .P1.Visible = True : .P2.Visible = True : .P3.Visible = True
+            .P1.Visible = True : .P2.Visible = True : .P3.Visible = True : .s1.Visible = True : .s2.Visible = True
             If Not .TAB_PipeOutput.TabPages.Contains(.TAB_Pipes) Then .TAB_PipeOutput.TabPages.Add(.TAB_Pipes)
             If Not .TAB_JunctionOutput.TabPages.Contains(.TAB_All_Junctions) Then .TAB_JunctionOutput.TabPages.Add(.TAB_All_Junctions)
             .TAB_GeneralOutput.Visible = True : .TAB_PipeOutput.Visible = True : .TAB_JunctionOutput.Visible = True
@@ -108,6 +109,8 @@ Partial Module SolveMod
         End With
         INPUTMOD.SetGeneralToTab(3)
         INPUTMOD.SetPipeGridToTab(3)
+        ' The panels shown again share the window's height, as after a resize.
+        Call ArrangeFormOutput()
     End Sub
 
     Private Sub FillOutputTable(ByVal Grid As RENVEVIAGrid, ByVal IsPipe As Boolean, Optional ByVal JctType As Integer = 0)
