@@ -86,6 +86,26 @@ Partial Friend Class GraphDataForm
             GraphObj.GraphAxisY2.Title.Visibility = DefaultBoolean.True
         End If
 
+        ' The titles made here are the graph's defaults: a title's Tag holds its text (Reset goes
+        ' back to it), an axis's Tag the units part that a typed title keeps: "Flow Length (feet)"
+        ' gives "(feet)".
+        GraphObj.GraphHeader.Tag = GraphObj.GraphHeader.Text
+        GraphObj.GraphHeader.Visibility = DefaultBoolean.True
+        For Each Ax As Axis2D In {GraphObj.GraphAxisX, GraphObj.GraphAxisY, GraphObj.GraphAxisY2}
+            Ax.Title.Tag = Ax.Title.Text
+            Ax.Tag = If(Ax.Title.Text.Contains("("), Ax.Title.Text.Substring(Ax.Title.Text.LastIndexOf("(")), "")
+            Ax.Title.Visibility = DefaultBoolean.True
+        Next
+
+        ' A profile's series are named, and shown or hidden, as its default legend says.
+        If DirtyLegend And mFormUsageType = formusageEnum.formusageGraphProfile Then
+            For i As Integer = 1 To Math.Min(NumSetTitles.GetUpperBound(0), GraphObj.GRA_Data.Series.Count)
+                GraphObj.GRA_Data.Series(i - 1).LegendText = NumSetTitles(i)
+                GraphObj.GRA_Data.Series(i - 1).Tag = NumSetTitles(i)
+                GraphObj.GRA_Data.Series(i - 1).Visible = NumSetTitlesVisible(i)
+            Next
+        End If
+
         ' Pass to graphs
         GraphObj.GRA_Data.Legend.Visibility = DefaultBoolean.True
 

@@ -62,9 +62,9 @@ Partial Friend Class GraphForm
             End If
         End If
 
-        If area = GraphAreaEnum.XAxisScale Then
-            ' This scale-only reset needs WholeRange.Tag to hold the four-value range array. The
-            ' title and font are left as they are.
+        If area = GraphAreaEnum.XAxisScale And GraphAxisX.WholeRange.Tag IsNot Nothing Then
+            ' This scale-only reset puts back the four-value range array held in WholeRange.Tag;
+            ' with none held the automatic range stays. The title and font are left as they are.
             axisRange = CType(GraphAxisX.WholeRange.Tag, Double())
             GraphAxisX.WholeRange.MinValue = axisRange(0)
             GraphAxisX.WholeRange.MaxValue = axisRange(1)
@@ -95,7 +95,7 @@ Partial Friend Class GraphForm
             End If
         End If
 
-        If area = GraphAreaEnum.YAxisScale Then
+        If area = GraphAreaEnum.YAxisScale And GraphAxisY.WholeRange.Tag IsNot Nothing Then
                 axisRange = CType(GraphAxisY.WholeRange.Tag, Double())
                 GraphAxisY.WholeRange.MinValue = axisRange(0)
                 GraphAxisY.WholeRange.MaxValue = axisRange(1)

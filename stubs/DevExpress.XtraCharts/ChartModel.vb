@@ -240,6 +240,8 @@ Namespace DevExpress.XtraCharts
 
         Public Sub New(argument As Object)
             Me.Argument = argument
+            ' A point made with only its argument is empty (a missing point): it is not drawn.
+            IsEmpty = True
         End Sub
 
         Public Sub New(argument As Object, ParamArray values As Double())
