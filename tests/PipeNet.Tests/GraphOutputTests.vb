@@ -296,6 +296,33 @@ Public Class GraphOutputTests
         Assert.Empty(Dialogs.Messages)
     End Sub
 
+    ' A profile of pipe 1 shows its header, the Y axis titled with the parameter and its units and
+    ' the one curve named after the parameter; a title typed in the box of the Format menu's
+    ' X-Axis command keeps the axis's units, feet.
+    <Fact>
+    Public Sub ProfileGraphTitlesShowAndATypedXAxisTitleKeepsItsUnits()
+        BuildTwoPressureModel()
+        FORMMDI.MNU_AnalysisRun()
+        FORMMDI.SetActiveForm(FormGraphTabber)
+        FORMMDIControls.tabTop.SelectedTabPage = FORMMDIControls.tbGraphList
+        With FORMGraphData
+            .tab_Specs.SelectedTabPage = .tab_Profile
+            .chklst_ProfilePipes.SetItemChecked(0, True)
+            .btn_Apply.PerformClick()
+        End With
+        Assert.Equal(DevExpress.Utils.DefaultBoolean.True, FORMGraph.GraphHeader.Visibility)
+        Assert.Equal(DevExpress.Utils.DefaultBoolean.True, FORMGraph.GraphAxisY.Title.Visibility)
+        Assert.Equal("Pressure Static (psia)", FORMGraph.GraphAxisY.Title.Text)
+        Assert.Equal({"Pressure Static"}, FORMGraph.GRA_Data.Series.Cast(Of DevExpress.XtraCharts.Series)().Where(Function(s) s.Visible).Select(Function(s) s.LegendText))
+        Dim Links = Function(Items As ToolStripItemCollection, Cmd As C1.Win.C1Command.C1Command) Items.Cast(Of ToolStripItem)().First(Function(i) TypeOf i.Tag Is C1.Win.C1Command.C1CommandLink AndAlso CType(i.Tag, C1.Win.C1Command.C1CommandLink).Command Is Cmd)
+        Dim Format As ToolStripDropDownItem = CType(Links(FORMGraph.tsb_Graph_Results.Items, FORMGraph.cmFormat), ToolStripDropDownItem)
+        Links(Format.DropDownItems, FORMGraph.tb_Gr_FmtAxisX).PerformClick()
+        Assert.Equal("Flow Length", FORMGraph.txtGr.Text)
+        FORMGraph.txtGr.Text = "Distance"
+        Assert.Equal("Distance (feet)", FORMGraph.GraphAxisX.Title.Text)
+        Assert.Empty(Dialogs.Messages)
+    End Sub
+
     ' The workbook picked first, then a link whose value cell is typed as C4: pipe 1's mass flow,
     ' 0.0119 lbm/s, lands in C4 of that workbook.
     <Fact>
