@@ -7,21 +7,18 @@ Partial Module CommonControls
     ' the text to the list when no item matches and selects it.
     Friend Function Change_ComboBox_ListIndex(ByVal Combo As ComboBox, ByVal ComboBox_Text As String, Optional ByVal MatchWord As Boolean = False, Optional ByVal IgnoreCase As Boolean = False, Optional ByVal AddIfMissing As Boolean = False) As Boolean
 
-        Dim OldIndex As Integer
-        OldIndex = Combo.SelectedIndex
+        Dim NewIndex As Integer
         If AddIfMissing AndAlso Find_ComboBox_ListIndex(Combo, ComboBox_Text, MatchWord, IgnoreCase) < 0 Then
             Combo.Items.Add(Trim(ComboBox_Text))
         End If
-        ' When the text is not found the selection briefly becomes -1 before being restored, so
-        ' change handlers can fire twice.
-        Combo.SelectedIndex = Find_ComboBox_ListIndex(Combo, ComboBox_Text, MatchWord, IgnoreCase)
-        If Combo.SelectedIndex < 0 Then
+        NewIndex = Find_ComboBox_ListIndex(Combo, ComboBox_Text, MatchWord, IgnoreCase)
+        If NewIndex < 0 Then
             ' Do not change the unit list selection if the requested list item is not found
-            Combo.SelectedIndex = OldIndex
             ' False means the previous selection is kept.
             Change_ComboBox_ListIndex = False
             Exit Function
         End If
+        Combo.SelectedIndex = NewIndex
         Return True
     End Function
 

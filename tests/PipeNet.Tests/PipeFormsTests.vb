@@ -47,6 +47,27 @@ Public Class PipeFormsTests
         Assert.Contains("2.5", PipeObj(1).PipeLossString)
     End Sub
 
+    ' A new pipe (units "None") opened from the workspace shows the preferred length unit, feet, so
+    ' 640 typed is stored as 640 ft.
+    <Fact>
+    Public Sub NewPipeLengthIsInThePreferredUnit()
+        BuildTwoPressureModel()
+        Dim Api As New AFTAPI.AFTAPIService
+        Assert.Equal("", Api.AFTAPIAddJctByCoords(JunctionTypeEnum.BRANCH, 3, 250, 300))
+        Assert.Equal("", Api.AFTAPIAddPipe(2, 1, 3))
+        AutoConnectAll(False)
+        Dialogs.Answer(Of PipeForm)(
+            Sub(frm)
+                frm.TXT_Length.Text = "640"
+                frm.BTN_OK.PerformClick()
+            End Sub)
+        FORMWorkspace.WorkspacePipeIndex = PipeIndexFromTag(2)
+        OpenSpecWindow()
+        Assert.Empty(Dialogs.Messages)
+        Assert.Equal("feet", PipeObj(PipeIndexFromTag(2)).LengthUnits)
+        Assert.Equal(640.0!, PipeObj(PipeIndexFromTag(2)).LengthTotal)
+    End Sub
+
     ' Junction 3 of type JctType between the two pressure junctions (a tee gets a third pipe to a
     ' third pressure junction), opened from the workspace: its window T gets an elevation of 12.5,
     ' then OK or Cancel.
