@@ -384,6 +384,70 @@ Friend Class CJctBranch
     End Function
 
     ''' <summary>
+    ''' The Global Junction Edit rows of this junction: its own data (RowData the list item that
+    ''' CopyJctTypeDataFromGrid takes), the common optional rows and, in sizing, the sizing level.
+    ''' </summary>
+    Public Function FillJctTypeGrid(ByRef GEGrid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic, ByRef Parent As CJctCommon) As Object
+        Dim Row As Integer
+        Dim k As Boolean
+
+        If EXE_Mode Then On Error Resume Next
+
+        ' One elevation: the inlet row is relabelled and the outlet row dropped.
+        With GEGrid
+            For Row = .Rows - 1 To 0 Step -1
+                If .TextMatrix(Row, 3) = "Inlet Elevation" Then .TextMatrix(Row, 3) = "Elevation"
+                If .TextMatrix(Row, 3) = "Outlet Elevation" Then .RemoveItem(Row)
+            Next Row
+        End With
+
+        k = AddGEGridSection(GEGrid, "Branch Model", 0, 0)
+        k = AddGEGridRow(GEGrid, "Fluid", If(EmptyString(FluidName), "Unspecified", Trim(FluidName)), 0, jctbranchlistItems.jctbranchlistFluidName, "")
+        k = AddGEGridRow(GEGrid, "Boundary Flow", If(UnitsExist(BoundaryFlowUnits), ToSTR(BoundaryFlow) & " " & BoundaryFlowUnits, "Unspecified"), 0, jctbranchlistItems.jctbranchlistBoundaryFlow, "")
+        k = AddGEGridRow(GEGrid, "Boundary Temperature", If(UnitsExist(BoundaryTemperatureUnits), ToSTR(BoundaryTemperature) & " " & BoundaryTemperatureUnits, "Unspecified"), 0, jctbranchlistItems.jctbranchlistBoundaryTemperature, "")
+
+        k = AddGEGridSection(GEGrid, "Optional", 0, 0)
+        Parent.FillEditGridJctCommon(GEGrid, Parent, False)
+        If IsAutomatedSizingUsedAny() Then
+            k = AddGEGridSection(GEGrid, "Sizing", 0, 0)
+            k = AddGEGridRow(GEGrid, "Sizing Level", If(OptimizeFlag = 5, "Automated Size", If(OptimizeFlag = 3, "Cost Used in Sizing", If(OptimizeFlag = 2, "Cost Report Only", "None"))), 0, jctbranchlistItems.jctbranchlistOptFlag, "")
+        End If
+        Return True
+    End Function
+
+    ''' <summary>
+    ''' Copies from SourceJct the items whose Global Junction Edit row is checked, by the list item
+    ''' in RowData. Returns False.
+    ''' </summary>
+    Public Function CopyJctTypeDataFromGrid(ByRef SourceJct As CJctCommon, ByRef GEGrid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic) As Boolean
+        Dim Row As Integer
+
+        If EXE_Mode Then On Error Resume Next
+
+        With SourceJct.JBranch
+            For Row = 0 To GEGrid.Rows - 1
+                If GEGrid.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpChecked, Row, 1) = C1.Win.C1FlexGrid.Classic.CellCheckedSettings.flexChecked Then
+                    Select Case GEGrid.RowData(Row)
+                        Case jctbranchlistItems.jctbranchlistFluidName
+                            FluidName = .FluidName
+                        Case jctbranchlistItems.jctbranchlistBoundaryFlow
+                            BoundaryFlowType = .BoundaryFlowType
+                            BoundaryFlow = .BoundaryFlow
+                            BoundaryFlowUnits = .BoundaryFlowUnits
+                        Case jctbranchlistItems.jctbranchlistBoundaryTemperature
+                            BoundaryTempEnthFlag = .BoundaryTempEnthFlag
+                            BoundaryTemperature = .BoundaryTemperature
+                            BoundaryTemperatureUnits = .BoundaryTemperatureUnits
+                        Case jctbranchlistItems.jctbranchlistOptFlag
+                            OptimizeFlag = .OptimizeFlag
+                    End Select
+                End If
+            Next Row
+        End With
+        Return False
+    End Function
+
+    ''' <summary>
     ''' Lines of the junction's pop-up (slot 0 unused); the count goes to NumJctTypePopUpLines.
     ''' </summary>
     Public Function FillJctTypePopUp(ByVal TypeFlag As Integer, ByRef Parent As CJctCommon) As Object

@@ -20,6 +20,7 @@ Friend Class CJctElbow
         jctelbowlistLossValueUser3 = 108
         jctelbowlistOptFlag = 109
         jctelbowlistCostDBDesc = 110
+        jctelbowlistLossValue = 111
     End Enum
 
     Public ElbowType As Integer
@@ -248,6 +249,71 @@ Friend Class CJctElbow
         mvarNumConstraints = 0
         ReDim mvarConstraintName(1)
     End Sub
+
+    ''' <summary>
+    ''' The Global Junction Edit rows of this junction: its own data (RowData the list item that
+    ''' CopyJctTypeDataFromGrid takes), the common optional rows and, in sizing, the sizing level.
+    ''' </summary>
+    Public Function FillJctTypeGrid(ByRef GEGrid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic, ByRef Parent As CJctCommon) As Object
+        Dim Row As Integer
+        Dim k As Boolean
+
+        If EXE_Mode Then On Error Resume Next
+
+        ' One elevation: the inlet row is relabelled and the outlet row dropped.
+        With GEGrid
+            For Row = .Rows - 1 To 0 Step -1
+                If .TextMatrix(Row, 3) = "Inlet Elevation" Then .TextMatrix(Row, 3) = "Elevation"
+                If .TextMatrix(Row, 3) = "Outlet Elevation" Then .RemoveItem(Row)
+            Next Row
+        End With
+
+        k = AddGEGridSection(GEGrid, "Loss Model", 0, 0)
+        k = AddGEGridRow(GEGrid, "Bend Type", ToSTR(ElbowType), 0, jctelbowlistItems.jctelbowlistElbowType, "")
+        k = AddGEGridRow(GEGrid, "Angle", ToSTR(Angle) & " degrees", 0, jctelbowlistItems.jctelbowlistAngle, "")
+        k = AddGEGridRow(GEGrid, "r/D", ToSTR(R_D), 0, jctelbowlistItems.jctelbowlistR_D, "")
+        k = AddGEGridRow(GEGrid, "Loss Value", ToSTR(LossValueUser), 0, jctelbowlistItems.jctelbowlistLossValue, "")
+
+        k = AddGEGridSection(GEGrid, "Optional", 0, 0)
+        Parent.FillEditGridJctCommon(GEGrid, Parent, False)
+        If IsAutomatedSizingUsedAny() Then
+            k = AddGEGridSection(GEGrid, "Sizing", 0, 0)
+            k = AddGEGridRow(GEGrid, "Sizing Level", If(OptimizeFlag = 5, "Automated Size", If(OptimizeFlag = 3, "Cost Used in Sizing", If(OptimizeFlag = 2, "Cost Report Only", "None"))), 0, jctelbowlistItems.jctelbowlistOptFlag, "")
+        End If
+        Return True
+    End Function
+
+    ''' <summary>
+    ''' Copies from SourceJct the items whose Global Junction Edit row is checked, by the list item
+    ''' in RowData. Returns False.
+    ''' </summary>
+    Public Function CopyJctTypeDataFromGrid(ByRef SourceJct As CJctCommon, ByRef GEGrid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic) As Boolean
+        Dim Row As Integer
+
+        If EXE_Mode Then On Error Resume Next
+
+        With SourceJct.JElbow
+            For Row = 0 To GEGrid.Rows - 1
+                If GEGrid.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpChecked, Row, 1) = C1.Win.C1FlexGrid.Classic.CellCheckedSettings.flexChecked Then
+                    Select Case GEGrid.RowData(Row)
+                        Case jctelbowlistItems.jctelbowlistElbowType, jctelbowlistItems.jctelbowlistAngle, jctelbowlistItems.jctelbowlistR_D
+                            ElbowType = .ElbowType
+                            Angle = .Angle
+                            R_D = .R_D
+                        Case jctelbowlistItems.jctelbowlistLossValue
+                            LossValueUser = .LossValueUser
+                            LossValueUser2 = .LossValueUser2
+                            LossValueUser3 = .LossValueUser3
+                            Darby3KLossType = .Darby3KLossType
+                            EquivLengthLossType = .EquivLengthLossType
+                        Case jctelbowlistItems.jctelbowlistOptFlag
+                            OptimizeFlag = .OptimizeFlag
+                    End Select
+                End If
+            Next Row
+        End With
+        Return False
+    End Function
 
     ''' <summary>
     ''' Lines of the junction's pop-up (slot 0 unused); the count goes to NumJctTypePopUpLines.

@@ -12,6 +12,7 @@ Friend Class CJctGenComp
         jctgencomplistSpecialCondition = 101
         jctgencomplistOptFlag = 102
         jctgencomplistCostDBDesc = 103
+        jctgencomplistLossValue = 104
     End Enum
 
     Private mvarRestrictedArea As Single
@@ -298,6 +299,73 @@ Friend Class CJctGenComp
     ''' </summary>
     Public Function BuildDataFromOtherJctType(ByRef ActionType As Integer, ByRef IPos As Integer, ByRef ScenarioString As String, ByRef NumScenarioPipes As Integer, ByRef ParentPos As Integer, ByRef ParentString As String, ByRef NumParentPipes As Integer, ByRef SepType As Integer, ByRef JctTypeDataSource As datasourceEnum, ByRef ScenarioName As String, ByRef ScenarioAppNum As Integer, ByRef ScenarioDataVer As Integer, ByRef ParentAppNum As Integer, ByRef ParentDataVer As Integer, ByRef OtherJctType As Integer) As String
         BuildDataFromOtherJctType = ""
+    End Function
+
+    ''' <summary>
+    ''' The Global Junction Edit rows of this junction: its own data (RowData the list item that
+    ''' CopyJctTypeDataFromGrid takes), the common optional rows and, in sizing, the sizing level.
+    ''' </summary>
+    Public Function FillJctTypeGrid(ByRef GEGrid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic, ByRef Parent As CJctCommon) As Object
+        Dim Row As Integer
+        Dim k As Boolean
+
+        If EXE_Mode Then On Error Resume Next
+
+        ' One elevation: the inlet row is relabelled and the outlet row dropped.
+        With GEGrid
+            For Row = .Rows - 1 To 0 Step -1
+                If .TextMatrix(Row, 3) = "Inlet Elevation" Then .TextMatrix(Row, 3) = "Elevation"
+                If .TextMatrix(Row, 3) = "Outlet Elevation" Then .RemoveItem(Row)
+            Next Row
+        End With
+
+        k = AddGEGridSection(GEGrid, "Loss Model", 0, 0)
+        k = AddGEGridRow(GEGrid, "Loss Value", ToSTR(LossValueUser), 0, jctgencomplistItems.jctgencomplistLossValue, "")
+
+        k = AddGEGridSection(GEGrid, "Optional", 0, 0)
+        Parent.FillEditGridJctCommon(GEGrid, Parent, False)
+        If IsAutomatedSizingUsedAny() Then
+            k = AddGEGridSection(GEGrid, "Sizing", 0, 0)
+            k = AddGEGridRow(GEGrid, "Sizing Level", If(OptimizeFlag = 5, "Automated Size", If(OptimizeFlag = 3, "Cost Used in Sizing", If(OptimizeFlag = 2, "Cost Report Only", "None"))), 0, jctgencomplistItems.jctgencomplistOptFlag, "")
+        End If
+        Return True
+    End Function
+
+    ''' <summary>
+    ''' Copies from SourceJct the items whose Global Junction Edit row is checked, by the list item
+    ''' in RowData, a loss row bringing the whole loss model. Returns False.
+    ''' </summary>
+    Public Function CopyJctTypeDataFromGrid(ByRef SourceJct As CJctCommon, ByRef GEGrid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic) As Boolean
+        Dim Row As Integer
+        Dim i As Integer
+
+        If EXE_Mode Then On Error Resume Next
+
+        With SourceJct.JGenComp
+            For Row = 0 To GEGrid.Rows - 1
+                If GEGrid.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpChecked, Row, 1) = C1.Win.C1FlexGrid.Classic.CellCheckedSettings.flexChecked Then
+                    Select Case GEGrid.RowData(Row)
+                        Case jctgencomplistItems.jctgencomplistLossValue
+                            LossType = .LossType
+                            LossValueUser = .LossValueUser
+                            PressureType = .PressureType
+                            FlowType = .FlowType
+                            PressureUnits = .PressureUnits
+                            FlowUnits = .FlowUnits
+                            MaxGraphX = .MaxGraphX
+                            CurveFitType = .CurveFitType
+                            ' Setting each constant grows the list back to the source's count.
+                            NumCurveFitConsts = 0
+                            For i = 0 To .NumCurveFitConsts - 1
+                                CurveFitConstant(i) = .CurveFitConstant(i)
+                            Next i
+                        Case jctgencomplistItems.jctgencomplistOptFlag
+                            OptimizeFlag = .OptimizeFlag
+                    End Select
+                End If
+            Next Row
+        End With
+        Return False
     End Function
 
     ''' <summary>

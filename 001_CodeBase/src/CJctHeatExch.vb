@@ -353,6 +353,270 @@ Partial Class CJctHeatExch
 
     End Function
 
+    ''' <summary>
+    ''' This copies into this junction only the heat exchanger properties ticked in GEGrid, taking
+    ''' them from SourceJct's heat exchanger. Shared items such as HexType can be set by several
+    ''' ticked rows. The last row processed wins.
+    ''' </summary>
+    Public Function CopyJctTypeDataFromGrid(ByRef SourceJct As CJctCommon, ByRef GEGrid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic) As Boolean
+        'maintains a list of default values for heat exchanger properties
+        'passed a junction object and grid reference
+        'copies only those values associated with the type of heat exchanger to be copied
+        'calls onto the CJctCommon copy function that copies data common to all junctionTypes
+        'SourceJct: CJctCommon type object that represents the properties of a junction
+        'gegrid : reference to a C1.Win.C1FlexGrid.Classic.C1FlexGridClassic object that holds the values associated with the listTypes
+        If EXE_Mode Then
+            ' In EXE_Mode a failing statement is skipped and the copy goes on to the next
+            ' statement, so one bad item does not stop the other ticked items. In other modes the
+            ' error reaches the caller.
+            On Error Resume Next
+        End If
+        Dim i As Integer
+        Dim j As Integer
+        Dim NumTubes As Integer
+        Dim SourceJHeatExch As CJctHeatExch
+        Dim ListType As Object
+        Dim CurrentLoadFlag As Boolean
+        ' The caller's LoadFlag is saved so it can be put back at the end. A copy made while a
+        ' file is loading leaves the flag as it found it. The flag stays True for the whole copy
+        ' loop.
+        CurrentLoadFlag = LoadFlag
+        LoadFlag = True
+        SourceJHeatExch = SourceJct.JHeatExch
+
+        With GEGrid
+            For i = 0 To .Rows - 1
+                ' Only rows ticked in column 1 are copied, and every row is scanned, including row
+                ' 0. RowData holds the jctheatexchlistItems value that picks the property group.
+                ' Unticked rows and unknown values change nothing.
+                If .Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpChecked, i, 1) = C1.Win.C1FlexGrid.Classic.CellCheckedSettings.flexChecked Then
+                    ListType = .RowData(i)
+                    Select Case ListType
+                        ' Ticking any one of these four items copies the whole loss block. That
+                        ' block is the type, units, curve constants, user value, reference density
+                        ' and raw data file. These values are read together, so copying only part
+                        ' of them would mix two junctions' settings.
+                        Case Is = jctheatexchlistItems.jctheatexchLossType, jctheatexchlistItems.jctheatexchLossValue, jctheatexchlistItems.jctheatexchLossConstants, jctheatexchlistItems.jctheatexchRefDensity
+                            LossType = SourceJHeatExch.LossType
+                            PressureType = SourceJHeatExch.PressureType
+                            FlowType = SourceJHeatExch.FlowType
+                            PressureUnits = SourceJHeatExch.PressureUnits
+                            FlowUnits = SourceJHeatExch.FlowUnits
+                            MaxGraphX = SourceJHeatExch.MaxGraphX
+                            CurveFitType = SourceJHeatExch.CurveFitType
+                            NumCurveFitConsts = SourceJHeatExch.NumCurveFitConsts
+                            ' Only the first NumCurveFitConsts constants are copied, and the
+                            ' target array is not resized here. It must already hold at least that
+                            ' many entries. With a count of 0 the loop does not run.
+                            For j = 0 To NumCurveFitConsts - 1
+                                mvarCurveFitConstant(j) = SourceJHeatExch.CurveFitConstant(j)
+                            Next j
+                            LossValueUser = SourceJHeatExch.LossValueUser
+                            ' The reference density is copied only for loss type 3. Every other
+                            ' type is reset to no correction.
+                            Select Case LossType
+                                Case 3
+                                    'non density corrected loss, keep stored values
+                                    RefDensityType = SourceJHeatExch.RefDensityType
+                                    RefDensityUserValue = SourceJHeatExch.RefDensityUserValue
+                                    RefDensityUserUnits = SourceJHeatExch.RefDensityUserUnits
+                                Case Else
+                                    'all other loss types, set reference to none
+                                    RefDensityType = refdensityEnum.NoCorrection
+                                    ' Only the units are reset here. RefDensityUserValue keeps
+                                    ' whatever this junction held before.
+                                    RefDensityUserUnits = "None"
+                            End Select
+                            ' The loss raw data file name is held on the parent junction object,
+                            ' not on this heat exchanger. The heat rate file name below is held on
+                            ' this object.
+                            With JctObj(ParentJctIndex)
+                                ' The master file list is touched only when the names differ. The
+                                ' old reference is removed before the new one is added, so this
+                                ' junction is counted against one file at a time. Copying the same
+                                ' file name leaves the reference counts alone.
+                                If .RawDataFileName <> SourceJct.RawDataFileName Then
+                                    If Not EmptyString(.RawDataFileName) Then
+                                        'remove reference to this file from the master file list
+                                        RawDataManager.RemoveRawDataReference(.RawDataFileName, .Number, ScenarioMgr.CurrentNumber)
+                                    End If
+                                    'set the name of the raw data file reference
+                                    .RawDataFileName = SourceJct.RawDataFileName
+                                    If Not EmptyString(.RawDataFileName) Then
+                                        ' AddRawDataReference returns a count. A result of 0 means
+                                        ' the reference was not made, and the name falls back to
+                                        ' "None".
+                                        NumTubes = RawDataManager.AddRawDataReference(.RawDataFileName, .Number, ScenarioMgr.CurrentNumber, 1)
+                                        If NumTubes = 0 Then
+                                            'we don't want to check for number of tubes
+                                            'the rawdata manager has already checked this data and given a decalred name
+                                            'and we know what the nice name is as this file was originally read in from the decalred file name data
+                                            'but we also know that this file is not currently active, so are not going to check teh number of pipes, but only create the raw data file
+                                            .RawDataFileName = "None"
+                                        End If
+                                    Else
+                                    End If
+                                Else
+                                End If
+                            End With
+                        Case Is = jctheatexchlistItems.jctheatexchBaseArea
+                            BaseAreaType = SourceJHeatExch.BaseAreaType
+                            BaseAreaValue = SourceJHeatExch.BaseAreaValue
+                            BaseAreaUnits = SourceJHeatExch.BaseAreaUnits
+                        Case Is = jctheatexchlistItems.jctheatexchHexType
+                            HexType = SourceJHeatExch.HexType
+                        ' Any of these four heat rate items also copies HexType. The copied heat
+                        ' rate is then read under the source junction's heat exchanger type.
+                        Case Is = jctheatexchlistItems.jctheatexchHeatRate, jctheatexchlistItems.jctheatexchExitTemp, jctheatexchlistItems.jctheatexchTempRise, jctheatexchlistItems.jctheatexchEnthRise
+                            HeatRate = SourceJHeatExch.HeatRate
+                            HeatRateUnits = SourceJHeatExch.HeatRateUnits
+                            HexType = SourceJHeatExch.HexType
+                        Case Is = jctheatexchlistItems.jctheatexchHeatCurveParams
+                            HeatRateCurveUnits = SourceJHeatExch.HeatRateCurveUnits
+                            HeatRateFlowType = SourceJHeatExch.HeatRateFlowType
+                            HeatRateFlowUnits = SourceJHeatExch.HeatRateFlowUnits
+                            HeatRateMaxGraphX = SourceJHeatExch.HeatRateMaxGraphX
+                            HeatRateCurveFitType = SourceJHeatExch.HeatRateCurveFitType
+                            NumHeatRateCurveFitConsts = SourceJHeatExch.NumHeatRateCurveFitConsts
+                            For j = 0 To NumHeatRateCurveFitConsts - 1
+                                HeatRateCurveFitConstant(j) = SourceJHeatExch.HeatRateCurveFitConstant(j)
+                            Next j
+                            ' This follows the same remove-then-add rule as the loss raw data
+                            ' file. The references are keyed by the parent junction's number and
+                            ' the current scenario. NumTubes is reused here only to test the
+                            ' returned count.
+                            If HeatRateRawDataFileName <> SourceJHeatExch.HeatRateRawDataFileName Then
+                                If Not EmptyString(HeatRateRawDataFileName) Then
+                                    'remove reference to this file from the master file list
+                                    'only if this junction is not linked to the master H-Q Junction
+                                    RawDataManager.RemoveRawDataReference(HeatRateRawDataFileName, JctObj(ParentJctIndex).Number, ScenarioMgr.CurrentNumber)
+                                End If
+                                'set the name of the raw data file reference
+                                HeatRateRawDataFileName = SourceJHeatExch.HeatRateRawDataFileName
+                                If Not EmptyString(HeatRateRawDataFileName) Then
+                                    NumTubes = RawDataManager.AddRawDataReference(HeatRateRawDataFileName, JctObj(ParentJctIndex).Number, ScenarioMgr.CurrentNumber, 1)
+                                    If NumTubes = 0 Then
+                                        ' A 0 count leaves the name as "None", so an empty or
+                                        ' failed reference is never kept.
+                                        HeatRateRawDataFileName = "None"
+                                    Else
+                                    End If
+                                Else
+                                End If
+                            End If
+                        Case Is = jctheatexchlistItems.jctheatexchSecondFlow
+                            SecondFlowRate = SourceJHeatExch.SecondFlowRate
+                            SecondFlowRateUnits = SourceJHeatExch.SecondFlowRateUnits
+                            ' HexType is taken from the source only when this junction's current
+                            ' type is 0, 7, 8, 10, 11 or 12. Every other type keeps its own
+                            ' HexType and gets only the secondary value. The same rule repeats for
+                            ' each secondary-side item below.
+                            Select Case HexType
+                                Case 0, 7 To 8, 10 To 12
+                                    HexType = SourceJHeatExch.HexType
+                                Case Else
+                                    'do nothing
+                            End Select
+                        Case Is = jctheatexchlistItems.jctheatexchSecondSpecHeat
+                            SecondSpecificHeat = SourceJHeatExch.SecondSpecificHeat
+                            SecondSpecificHeatUnits = SourceJHeatExch.SecondSpecificHeatUnits
+                            Select Case HexType
+                                Case 0, 7 To 8, 10 To 12
+                                    HexType = SourceJHeatExch.HexType
+                                Case Else
+                                    'do nothing
+                            End Select
+                        Case Is = jctheatexchlistItems.jctheatexchSecondTemp
+                            SecondInletTemp = SourceJHeatExch.SecondInletTemp
+                            SecondInletTempUnits = SourceJHeatExch.SecondInletTempUnits
+                            Select Case HexType
+                                Case 0, 7 To 8, 10 To 12
+                                    HexType = SourceJHeatExch.HexType
+                                Case Else
+                                    'do nothing
+                            End Select
+                        Case Is = jctheatexchlistItems.jctheatexchSecondArea
+                            SecondArea = SourceJHeatExch.SecondArea
+                            SecondAreaUnits = SourceJHeatExch.SecondAreaUnits
+                            Select Case HexType
+                                Case 0, 7 To 8, 10 To 12
+                                    HexType = SourceJHeatExch.HexType
+                                Case Else
+                                    'do nothing
+                            End Select
+                        Case Is = jctheatexchlistItems.jctheatexchSecondConvCoeff
+                            'load up the values in to the second convection coefficient from the from the grid
+                            SecondConvCoefficient = SourceJHeatExch.SecondConvCoefficient
+                            SecondConvCoefficientUnits = SourceJHeatExch.SecondConvCoefficientUnits
+                            Select Case HexType
+                                Case 0, 7 To 8, 10 To 12
+                                    HexType = SourceJHeatExch.HexType
+                                Case Else
+                                    'do nothing
+                            End Select
+                        Case Is = jctheatexchlistItems.jctheatexchDesignFactorHeatTransfer
+                            'copny over the design factor value
+                            DesignFactorHeatTransfer = SourceJHeatExch.DesignFactorHeatTransfer
+                        Case Is = jctheatexchlistItems.jctheatexchlistLossMultipliers
+                            'loss multipliers
+                            ClearAllLossMultipliers(False)
+                            mvarLossMultipliers.CopyMeFrom(SourceJHeatExch.LossMultipliers)
+                            ' The unit factor is recomputed after the copy so it matches the new
+                            ' multiplier set.
+                            SetLossMultDiamUnitFactor()
+                        Case Is = jctheatexchlistItems.jctheatexchOptFlag
+                            OptimizeFlag = SourceJHeatExch.OptimizeFlag
+                        Case Is = jctheatexchlistItems.jctheatexchTubeType
+                            TubeMaterial = SourceJHeatExch.TubeMaterial
+                            TubeSize = SourceJHeatExch.TubeSize
+                            TubeType = SourceJHeatExch.TubeType
+                            TubeID = SourceJHeatExch.TubeID
+                            TubeIDUnits = SourceJHeatExch.TubeIDUnits
+                        Case Is = jctheatexchlistItems.jctheatexchTubeRoughness
+                            RoughnessDB = SourceJHeatExch.RoughnessDB
+                            RoughnessType = SourceJHeatExch.RoughnessType
+                            Roughness = SourceJHeatExch.Roughness
+                            RoughnessUnits = SourceJHeatExch.RoughnessUnits
+                        Case Is = jctheatexchlistItems.jctheatexchTubeScaleFactor
+                            ScaleFactor = SourceJHeatExch.ScaleFactor
+                        Case Is = jctheatexchlistItems.jctheatexchTubeTotalNum
+                            TotalNumTubes = SourceJHeatExch.TotalNumTubes
+                        Case Is = jctheatexchlistItems.jctheatexchTubeNumPasses
+                            NumPasses = SourceJHeatExch.NumPasses
+                        Case Is = jctheatexchlistItems.jctheatexchTubePctBlocked
+                            PctBlockedTubes = SourceJHeatExch.PctBlockedTubes
+                        Case Is = jctheatexchlistItems.jctheatexchTubeLength
+                            TubeLengthPerPass = SourceJHeatExch.TubeLengthPerPass
+                            TubeLengthUnits = SourceJHeatExch.TubeLengthUnits
+                        Case Is = jctheatexchlistItems.jctheatexchTubeAddLoss
+                            AdditionalLossFactor = SourceJHeatExch.AdditionalLossFactor
+                        Case Else
+                            'do nothing
+                    End Select
+                End If
+            Next i
+        End With
+        ' This releases the reference to the source junction's heat exchanger. The source object
+        ' itself is not changed by this method.
+        SourceJHeatExch = Nothing
+        'check to see if the loss type got messed up
+        If LossType = 0 Then
+            'set to next best available
+            LossType = 1
+            ' A loss type of 0 left over after the copy is replaced by type 1, with LossValueUser
+            ' set to -1 alongside it.
+            LossValueUser = -1
+        End If
+        'do any remaining work on the data
+        LoadFlag = False
+        ' The base area and loss factor are recomputed once, after the loop, so they see every
+        ' copied item whatever the grid row order. LoadFlag is False while these two calls run.
+        CalcBaseArea()
+        UpdateLossFactor(diaChangeEnum.diaInput)
+        ' The caller's LoadFlag is restored only here. An early exit would leave it True.
+        LoadFlag = CurrentLoadFlag
+    End Function
+
 #End Region
 
 End Class

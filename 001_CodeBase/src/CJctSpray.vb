@@ -268,6 +268,95 @@ Partial Friend Class CJctSpray
 
     End Function
 
+    ''' <summary>
+    ''' Copies from SourceJct's spray the items whose Global Junction Edit row (RowData, a
+    ''' jctspraylistItems value as FillJctTypeGrid gives it) is checked: any loss row brings the
+    ''' whole loss model. K factors and elevation deltas go pipe by pipe over the connections both
+    ''' junctions have. Returns False.
+    ''' </summary>
+    Public Function CopyJctTypeDataFromGrid(ByRef SourceJct As CJctCommon, ByRef GEGrid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic) As Boolean
+        If EXE_Mode Then On Error Resume Next
+        Dim Row As Integer
+        Dim i As Integer
+
+        With SourceJct.JSpray
+            For Row = 0 To GEGrid.Rows - 1
+                If GEGrid.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpChecked, Row, 1) = C1.Win.C1FlexGrid.Classic.CellCheckedSettings.flexChecked Then
+                    Select Case GEGrid.RowData(Row)
+                        Case jctspraylistItems.jctsprayLossType, jctspraylistItems.jctspraySprinkler, jctspraylistItems.jctsprayLossConstants, jctspraylistItems.jctsprayRefDensity
+                            LossType = .LossType
+                            LossValue = .LossValue
+                            PressureType = .PressureType
+                            FlowType = .FlowType
+                            PressureUnits = .PressureUnits
+                            FlowUnits = .FlowUnits
+                            MaxGraphX = .MaxGraphX
+                            CurveFitType = .CurveFitType
+                            NumCurveFitConsts = .NumCurveFitConsts
+                            For i = 0 To NumCurveFitConsts - 1
+                                mvarCurveFitConstant(i) = .CurveFitConstant(i)
+                            Next i
+                            RefDensityType = .RefDensityType
+                            RefDensityUserValue = .RefDensityUserValue
+                            RefDensityUserUnits = .RefDensityUserUnits
+                            SprayType = .SprayType
+                            SpargerHoles = .SpargerHoles
+                        Case jctspraylistItems.jctsprayExitPressure
+                            ExitPressureType = .ExitPressureType
+                            ExitPressure = .ExitPressure
+                            ExitPressureUnits = .ExitPressureUnits
+                        Case jctspraylistItems.jctsprayExitTemperature
+                            ExitTemperature = .ExitTemperature
+                            ExitTemperatureUnits = .ExitTemperatureUnits
+                        Case jctspraylistItems.jctsprayFlowArea
+                            SprayType = .SprayType
+                            FlowArea = .FlowArea
+                            FlowAreaUnits = .FlowAreaUnits
+                            SpargerHoles = .SpargerHoles
+                        Case jctspraylistItems.jctsprayCdA
+                            RestrictedArea = .RestrictedArea
+                            RestrictedAreaUnits = .RestrictedAreaUnits
+                        Case jctspraylistItems.jctsprayKFactors
+                            For i = 1 To System.Math.Min(NumJctTypePipes, .NumJctTypePipes)
+                                K_In(i) = .K_In(i)
+                                K_Out(i) = .K_Out(i)
+                            Next i
+                        Case jctspraylistItems.jctsprayElevDelta
+                            ElevationDeltaUnits = .ElevationDeltaUnits
+                            For i = 1 To System.Math.Min(NumJctTypePipes, .NumJctTypePipes)
+                                ElevationDelta(i) = .ElevationDelta(i)
+                            Next i
+                        Case jctspraylistItems.jctsprayFirstTransientData, jctspraylistItems.jctspraySecondTransientData
+                            i = GEGrid.RowData(Row) - jctspraylistItems.jctsprayFirstTransientData
+                            ClearAllTransientData(i)
+                            TransientData(i).CopyMeFrom(.TransientData(i))
+                            PctDependentValues = .PctDependentValues
+                        Case jctspraylistItems.jctsprayTransientSpecialCondition
+                            TransientSpecialCondition = .TransientSpecialCondition
+                        Case jctspraylistItems.jctsprayRepeatTransient
+                            RepeatTransient(0) = .RepeatTransient(0)
+                            RepeatTransient(1) = .RepeatTransient(1)
+                        Case jctspraylistItems.jctsprayAbsoluteTime
+                            AbsoluteTime = .AbsoluteTime
+                        Case jctspraylistItems.jctsprayFirstEvent, jctspraylistItems.jctspraySecondEvent
+                            i = GEGrid.RowData(Row) - jctspraylistItems.jctsprayFirstEvent
+                            EventParameter(i) = .EventParameter(i)
+                            EventOperator(i) = .EventOperator(i)
+                            EventValue(i) = .EventValue(i)
+                            EventValueUnits(i) = .EventValueUnits(i)
+                            EventFirstLocation(i) = .EventFirstLocation(i)
+                            EventFirstObject(i) = .EventFirstObject(i)
+                            EventSecondLocation(i) = .EventSecondLocation(i)
+                            EventSecondObject(i) = .EventSecondObject(i)
+                        Case jctspraylistItems.jctsprayOptFlag
+                            OptimizeFlag = .OptimizeFlag
+                    End Select
+                End If
+            Next Row
+        End With
+        Return False
+    End Function
+
     Public Function FindConstraint(ByRef ConstraintName As String, Optional ByRef ConstraintIndex As Integer = 0) As Boolean
 
         If EXE_Mode Then On Error Resume Next

@@ -259,6 +259,98 @@ Partial Friend Class CJctTank
     End Function
 
     ''' <summary>
+    ''' Copies from SourceJct's tank the items whose Global Junction Edit row (RowData, as
+    ''' FillJctTypeGrid numbers them) is checked. K factors go pipe by pipe over the connections
+    ''' both tanks have. Returns False.
+    ''' </summary>
+    Public Function CopyJctTypeDataFromGrid(ByRef SourceJct As CJctCommon, ByRef GEGrid As C1FlexGridClassic) As Boolean
+
+        Dim Row As Integer
+        Dim I As Integer
+
+        If EXE_Mode Then On Error Resume Next
+
+        With SourceJct.JTank
+            For Row = 0 To GEGrid.Rows - 1
+                If GEGrid.Cell(CellPropertySettings.flexcpChecked, Row, 1) = CellCheckedSettings.flexChecked Then
+                    Select Case GEGrid.RowData(Row)
+                        Case 114
+                            TankType = .TankType
+                        Case 116
+                            KnownParametersInitially = .KnownParametersInitially
+                        Case 110
+                            FluidName = .FluidName
+                        Case 103
+                            SurfacePressure = .SurfacePressure
+                            SurfacePressureUnits = .SurfacePressureUnits
+                        Case 105
+                            Temperature = .Temperature
+                            TemperatureUnits = .TemperatureUnits
+                        Case 117
+                            TankElevationBottom = .TankElevationBottom
+                            TankElevationBottomUnits = .TankElevationBottomUnits
+                        Case 118
+                            TankHeight = .TankHeight
+                            TankHeightUnits = .TankHeightUnits
+                        Case 119
+                            UseTankVolumeData = .UseTankVolumeData
+                            mvarTankVolumeData.CopyMeFrom(.TankVolumeData)
+                            TankArea = .TankArea
+                            TankAreaUnits = .TankAreaUnits
+                        Case 120
+                            PolytropicConstant = .PolytropicConstant
+                        Case 130
+                            PressureMax = .PressureMax
+                            PressureMaxUnits = .PressureMaxUnits
+                        Case 131
+                            PressureMin = .PressureMin
+                            PressureMinUnits = .PressureMinUnits
+                        Case 106
+                            BalanceEnergy = .BalanceEnergy
+                        Case 107
+                            BalanceConcentration = .BalanceConcentration
+                        Case 108
+                            For I = 1 To System.Math.Min(NumJctTypePipes, .NumJctTypePipes)
+                                K_In(I) = .K_In(I)
+                                K_Out(I) = .K_Out(I)
+                                LossType(I) = .LossType(I)
+                                R_D(I) = .R_D(I)
+                            Next I
+                        Case 121
+                            TransientModel = .TransientModel
+                        Case 122, 123
+                            I = GEGrid.RowData(Row) - 122
+                            ClearAllTransientData(I)
+                            TransientData(I).CopyMeFrom(.TransientData(I))
+                            PctDependentValues = .PctDependentValues
+                        Case 125
+                            TransientSpecialCondition = .TransientSpecialCondition
+                        Case 126
+                            RepeatTransient(0) = .RepeatTransient(0)
+                            RepeatTransient(1) = .RepeatTransient(1)
+                        Case 127
+                            AbsoluteTime = .AbsoluteTime
+                        Case 128, 129
+                            I = GEGrid.RowData(Row) - 128
+                            EventParameter(I) = .EventParameter(I)
+                            EventOperator(I) = .EventOperator(I)
+                            EventValue(I) = .EventValue(I)
+                            EventValueUnits(I) = .EventValueUnits(I)
+                            EventFirstLocation(I) = .EventFirstLocation(I)
+                            EventFirstObject(I) = .EventFirstObject(I)
+                            EventSecondLocation(I) = .EventSecondLocation(I)
+                            EventSecondObject(I) = .EventSecondObject(I)
+                        Case 112
+                            OptimizeFlag = .OptimizeFlag
+                    End Select
+                End If
+            Next Row
+        End With
+        Return False
+
+    End Function
+
+    ''' <summary>
     ''' Only the optimisation flag is copied. If OtherTank is Nothing in EXE_Mode, the flag stays
     ''' unchanged; otherwise the error is raised.
     ''' </summary>

@@ -14,6 +14,7 @@ Friend Class CJctVenturi
         jctventurilistFlowAreaUnits = 103
         jctventurilistOptFlag = 104
         jctventurilistCostDBDesc = 105
+        jctventurilistLossValue = 106
     End Enum
 
     Public FlowArea As Single
@@ -262,6 +263,77 @@ Friend Class CJctVenturi
         mvarNumConstraints = 0
         ReDim mvarConstraintName(1)
     End Sub
+
+    ''' <summary>
+    ''' The Global Junction Edit rows of this junction: its own data (RowData the list item that
+    ''' CopyJctTypeDataFromGrid takes), the common optional rows and, in sizing, the sizing level.
+    ''' </summary>
+    Public Function FillJctTypeGrid(ByRef GEGrid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic, ByRef Parent As CJctCommon) As Object
+        Dim Row As Integer
+        Dim k As Boolean
+
+        If EXE_Mode Then On Error Resume Next
+
+        ' One elevation: the inlet row is relabelled and the outlet row dropped.
+        With GEGrid
+            For Row = .Rows - 1 To 0 Step -1
+                If .TextMatrix(Row, 3) = "Inlet Elevation" Then .TextMatrix(Row, 3) = "Elevation"
+                If .TextMatrix(Row, 3) = "Outlet Elevation" Then .RemoveItem(Row)
+            Next Row
+        End With
+
+        k = AddGEGridSection(GEGrid, "Loss Model", 0, 0)
+        k = AddGEGridRow(GEGrid, "Flow Area", If(UnitsExist(FlowAreaUnits), ToSTR(FlowArea) & " " & FlowAreaUnits, "Unspecified"), 0, jctventurilistItems.jctventurilistFlowArea, "")
+        k = AddGEGridRow(GEGrid, "Loss Value", ToSTR(LossValueUser), 0, jctventurilistItems.jctventurilistLossValue, "")
+
+        k = AddGEGridSection(GEGrid, "Optional", 0, 0)
+        Parent.FillEditGridJctCommon(GEGrid, Parent, False)
+        If IsAutomatedSizingUsedAny() Then
+            k = AddGEGridSection(GEGrid, "Sizing", 0, 0)
+            k = AddGEGridRow(GEGrid, "Sizing Level", If(OptimizeFlag = 5, "Automated Size", If(OptimizeFlag = 3, "Cost Used in Sizing", If(OptimizeFlag = 2, "Cost Report Only", "None"))), 0, jctventurilistItems.jctventurilistOptFlag, "")
+        End If
+        Return True
+    End Function
+
+    ''' <summary>
+    ''' Copies from SourceJct the items whose Global Junction Edit row is checked, by the list item
+    ''' in RowData, a loss row bringing the whole loss model. Returns False.
+    ''' </summary>
+    Public Function CopyJctTypeDataFromGrid(ByRef SourceJct As CJctCommon, ByRef GEGrid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic) As Boolean
+        Dim Row As Integer
+        Dim i As Integer
+
+        If EXE_Mode Then On Error Resume Next
+
+        With SourceJct.JVenturi
+            For Row = 0 To GEGrid.Rows - 1
+                If GEGrid.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpChecked, Row, 1) = C1.Win.C1FlexGrid.Classic.CellCheckedSettings.flexChecked Then
+                    Select Case GEGrid.RowData(Row)
+                        Case jctventurilistItems.jctventurilistFlowArea
+                            FlowArea = .FlowArea
+                            FlowAreaUnits = .FlowAreaUnits
+                        Case jctventurilistItems.jctventurilistLossValue
+                            LossType = .LossType
+                            LossValueUser = .LossValueUser
+                            PressureType = .PressureType
+                            FlowType = .FlowType
+                            PressureUnits = .PressureUnits
+                            FlowUnits = .FlowUnits
+                            MaxGraphX = .MaxGraphX
+                            CurveFitType = .CurveFitType
+                            ' Setting each constant grows the list back to the source's count.
+                            NumCurveFitConsts = 0
+                            For i = 0 To .NumCurveFitConsts - 1
+                                CurveFitConstant(i) = .CurveFitConstant(i)
+                            Next i
+                        Case jctventurilistItems.jctventurilistOptFlag
+                            OptimizeFlag = .OptimizeFlag
+                    End Select
+                End If
+            Next Row
+        End With
+        Return False
+    End Function
 
     ''' <summary>
     ''' Lines of the junction's pop-up (slot 0 unused); the count goes to NumJctTypePopUpLines.

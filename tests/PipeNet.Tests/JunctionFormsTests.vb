@@ -262,6 +262,36 @@ Public Class JunctionFormsTests
         Next
     End Sub
 
+    ' Edit, Global Junction Edit, Tanks: the tank window gives the edit junction 20 psia, and the
+    ' Pressure row, applied to the tank, sets it there.
+    <Fact>
+    Public Sub GlobalJunctionEditSetsATanksPressure()
+        BuildTwoPressureModel()
+        Dim T As Integer = AddJunctionBetween(JunctionTypeEnum.TANK)
+        Dialogs.Answer(Of GlobalJctForm)(
+            Sub(f)
+                f.BTN_OpenSpecWindow.PerformClick()
+                With f.GRD_SpecificJctChanges
+                    For Row As Integer = 0 To .Rows - 1
+                        If .TextMatrix(Row, 3) = "Pressure" Then .Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpChecked, Row, 1) = C1.Win.C1FlexGrid.Classic.CellCheckedSettings.flexChecked
+                    Next
+                End With
+                f.BTN_Select_All.PerformClick()
+                f.BTN_ApplyChanges.PerformClick()
+                f.BTN_OK.PerformClick()
+            End Sub)
+        Dialogs.Answer(Of TankForm)(
+            Sub(f)
+                Change_ComboBox_ListIndex(f.CMB_TankPressureUnits, "psia", False, False, False)
+                f.TXT_TankPressure.Text = "20"
+                f.BTN_OK.PerformClick()
+            End Sub)
+        FORMMenus.TB_EDIT_GLOBALJCTRESERVOIR.PerformClick()
+        Assert.Equal({"Changes completed."}, Dialogs.Messages)
+        Assert.Equal(20.0!, JctObj(T).JTank.SurfacePressure)
+        Assert.Equal("psia", JctObj(T).JTank.SurfacePressureUnits)
+    End Sub
+
     ' The Periodic Pressure box on the periodic frame's caption locks the frame's entries when
     ' cleared and frees them when checked (it starts checked).
     <Fact>
