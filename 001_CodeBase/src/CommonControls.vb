@@ -741,13 +741,14 @@ Partial Module CommonControls
     End Function
 
     ' Clears the cells of the first NumCols data columns that hold text which is not a number (a
-    ' pasted heading or note), in the data rows up to LastRow (-1: the last row).
+    ' pasted heading or note), in the data rows (below the frozen heading rows) up to LastRow
+    ' (-1: the last row).
     Friend Sub RemoveNonNumericInGrid(ByVal Grid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic, ByVal NumCols As Integer, Optional ByVal LastRow As Integer = -1)
         Dim Row, Col As Integer
         Dim CellText As String
         With Grid
             If LastRow < 0 Or LastRow >= .Rows Then LastRow = .Rows - 1
-            For Row = .FixedRows To LastRow
+            For Row = .FixedRows + .FrozenRows To LastRow
                 For Col = .FixedCols To System.Math.Min(.FixedCols + NumCols - 1, .Cols - 1)
                     CellText = Trim(.TextMatrix(Row, Col))
                     If Len(CellText) > 0 AndAlso Not IsNumeric(CellText) Then .TextMatrix(Row, Col) = ""

@@ -220,6 +220,33 @@ Public Class JunctionFormsTests
         End With
     End Sub
 
+    ' The fit keeps the grid's Parameter and Units rows, so OK stores the curve's flow and
+    ' pressure units (lbm/sec and psid, the three points as in the test above).
+    <Fact>
+    Public Sub CompressorCurveFitKeepsItsUnits()
+        BuildTwoPressureModel()
+        Dim J As Integer = AddJunctionBetween(JunctionTypeEnum.PUMP)
+        Dialogs.Answer(Of PumpForm)(Sub(f)
+                                        f.BTN_PumpConfig.PerformClick()
+                                        f.BTN_OK.PerformClick()
+                                    End Sub)
+        Dialogs.Answer(Of CurveFitConfigurationForm)(
+            Sub(f)
+                f.TAB_Data.SelectedTab = f.TAB_PumpData
+                For Each Cell As String() In {New String() {"3", "1", "0"}, New String() {"3", "2", "10"}, New String() {"4", "1", "2"}, New String() {"4", "2", "8.6"}, New String() {"5", "1", "4"}, New String() {"5", "2", "6.4"}}
+                    f.GRD_Data.StartEditing(CInt(Cell(0)), CInt(Cell(1)))
+                    f.GRD_Data.EditText = Cell(2)
+                    f.GRD_Data.FinishEditing(True)
+                Next
+                f.BTN_PerformCurveFit.PerformClick()
+                f.BTN_OK.PerformClick()
+            End Sub)
+        OpenJunctionWindow(J)
+        Assert.Empty(Dialogs.Messages)
+        Assert.Equal("lbm/sec", JctObj(J).JPump.FlowUnits)
+        Assert.Equal("psid", JctObj(J).JPump.PressureUnits)
+    End Sub
+
     ' Edit, Global Junction Edit, Valves: the valve window gives the edit junction K 3.75, and only
     ' the constant loss row, applied to both valves (one held K 1.5), sets it in each.
     <Fact>
