@@ -355,8 +355,9 @@ Friend Class EditComponentForm
                 Exit Sub
             End If
 
-            ' A scratch junction named "None" skips the database update entirely.
-            If JctObj(0).CustomName = "None" Then
+            ' The window's OK names the junction "None" when its data changed (its change report
+            ' holds a field); only then is the database update offered.
+            If JctObj(0).CustomName <> "None" Then
             Else
                 TmpText = "The junction data has been changed. Would you like to update the database file?"
                 Index = MsgBox(TmpText, MsgBoxStyle.ApplicationModal + MsgBoxStyle.Question + MsgBoxStyle.YesNo, AFTAppName)

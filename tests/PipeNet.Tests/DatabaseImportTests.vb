@@ -1,5 +1,5 @@
-' The Database menu's pipe material window and the EPANET import, each from the main window behind
-' the licence check.
+' The Database menu's pipe material and component windows and the EPANET import, each from the
+' main window behind the licence check.
 Public Class DatabaseImportTests
     Implements IDisposable
 
@@ -35,6 +35,45 @@ Public Class DatabaseImportTests
         Dim Material As CPipeMaterial = PipeMaterialList(GetMatNameIndex("Test Steel"))
         Assert.Equal(1.049!, Material.PipeSize(1).PipeType(1).ID)
         Assert.Contains("Test Steel,1 inch,STD,1.049,inches", IO.File.ReadAllText(UserData_FileName))
+    End Sub
+
+    ' Database, Component, Edit Data: junction 1 saved as "Supply" at 18.3 psia, edited to 19.6,
+    ' asks to update the database (Yes) and the scenario's junctions (No); a new junction picking
+    ' "Supply" then gets 19.6 psia.
+    <Fact>
+    Public Sub EditedComponentIsSaved()
+        BuildTwoPressureModel(18.3)
+        SelectObjectGraphics(JctIndexFromTag(1))
+        Dialogs.Answer(Of DataAddForm)(Sub(f)
+                                           f.TXT_Name.Text = "Supply"
+                                           f.BTN_OK.PerformClick()
+                                       End Sub)
+        FORMMDI.MNU_DatabaseAdd()
+        Dialogs.Answer(Of EditComponentForm)(Sub(f)
+                                                 f.TVW_JunctionTypes.SelectedNode = FindTreeNodeByText(f.TVW_JunctionTypes, "Supply")
+                                                 f.BTN_EditData.PerformClick()
+                                                 f.BTN_Close.PerformClick()
+                                             End Sub)
+        Dialogs.Answer(Of PressureJctForm)(Sub(f)
+                                               f.TXT_Pressure.Text = "19.6"
+                                               f.BTN_OK.PerformClick()
+                                           End Sub)
+        Dialogs.AnswerMessage(DialogResult.Yes)
+        Dialogs.AnswerMessage(DialogResult.No)
+        FORMMDI.MNU_DatabaseComponent()
+        Assert.Equal({"The junction data has been changed. Would you like to update the database file?",
+                      "Do you want to update the junctions in the current scenario with the new data?"}, Dialogs.Messages)
+        Dim Api As New AFTAPI.AFTAPIService
+        Assert.Equal("", Api.AFTAPIAddJctByCoords(JunctionTypeEnum.PRESSURE_KNOWN, 3, 700, 100))
+        Dim Filled As String = Nothing
+        Dialogs.Answer(Of PressureJctForm)(Sub(f)
+                                               f.CMB_CustomList.SelectedIndex = f.CMB_CustomList.FindStringExact("Supply")
+                                               Filled = f.TXT_Pressure.Text & " " & f.CMB_PressureUnits.Text
+                                               f.BTN_Cancel.PerformClick()
+                                           End Sub)
+        FORMWorkspace.WorkspaceJctIndex = JctIndexFromTag(3)
+        OpenSpecWindow()
+        Assert.Equal("19.6 psia", Filled)
     End Sub
 
     <Fact>
