@@ -62,8 +62,9 @@ Friend Class FluidEditListForm
 
                 CurrentFluidObj = Nothing
                 CurrentFluidObj = New CFluid
-                ' An OptChosen of 1 switches the new fluid to Bayer liquor. Any other choice keeps
-                ' the type a new CFluid starts with.
+                ' An OptChosen of 1 switches the new fluid to Bayer liquor. Any other choice makes
+                ' it a standard fluid (a new CFluid starts as type 2).
+                CurrentFluidObj.FluidType = FluidTypeEnum.fluidTypeStandard
                 If ResponseForm.OptChosen = 1 Then CurrentFluidObj.FluidType = FluidTypeEnum.fluidTypeBayer
             Else
                 ' Cancel leaves CurrentFluidObj unchanged, and the cursor was already restored
@@ -74,6 +75,7 @@ Friend Class FluidEditListForm
             '//Default fluid type
             CurrentFluidObj = Nothing
             CurrentFluidObj = New CFluid
+            CurrentFluidObj.FluidType = FluidTypeEnum.fluidTypeStandard
         End If
         ' Only the standard type opens the editor. A Bayer liquor choice creates CurrentFluidObj
         ' but adds nothing to the database or the list.
@@ -82,10 +84,10 @@ Friend Class FluidEditListForm
                 Dim NewFluidTypeForm As CurveFitConfigurationForm
 
                 System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
-                ' A fresh object is handed to the editor. In this branch the type is already
-                ' standard, so nothing set above is lost.
+                ' A fresh object, made a standard fluid, is handed to the editor.
                 CurrentFluidObj = Nothing
                 CurrentFluidObj = New CFluid
+                CurrentFluidObj.FluidType = FluidTypeEnum.fluidTypeStandard
 
                 NewFluidTypeForm = New CurveFitConfigurationForm
                 With NewFluidTypeForm

@@ -76,6 +76,23 @@ Public Class DatabaseImportTests
         Assert.Equal("19.6 psia", Filled)
     End Sub
 
+    ' Database, Fluid, Add New Fluid opens the fluid editor for the new entry.
+    <Fact>
+    Public Sub AddNewFluidOpensTheFluidEditor()
+        Dim Caption As String = Nothing
+        Dialogs.Answer(Of FluidEditListForm)(Sub(f)
+                                                 f.BTN_AddFluid.PerformClick()
+                                                 f.BTN_Close.PerformClick()
+                                             End Sub)
+        Dialogs.Answer(Of CurveFitConfigurationForm)(Sub(f)
+                                                         Caption = f.Text
+                                                         f.BTN_Cancel.PerformClick()
+                                                     End Sub)
+        FORMMDI.MNU_DatabaseFluid()
+        Assert.Empty(Dialogs.Messages)
+        Assert.Equal("Add New Fluid", Caption)
+    End Sub
+
     <Fact>
     Public Sub EpanetImportPlacesTheNetwork()
         Dim Inp As String = TempFile("Small.inp")
