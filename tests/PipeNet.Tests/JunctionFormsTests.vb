@@ -220,6 +220,33 @@ Public Class JunctionFormsTests
         End With
     End Sub
 
+    ' The fit keeps the grid's Parameter and Units rows, so OK stores the curve's flow and
+    ' pressure units (lbm/sec and psid, the three points as in the test above).
+    <Fact>
+    Public Sub CompressorCurveFitKeepsItsUnits()
+        BuildTwoPressureModel()
+        Dim J As Integer = AddJunctionBetween(JunctionTypeEnum.PUMP)
+        Dialogs.Answer(Of PumpForm)(Sub(f)
+                                        f.BTN_PumpConfig.PerformClick()
+                                        f.BTN_OK.PerformClick()
+                                    End Sub)
+        Dialogs.Answer(Of CurveFitConfigurationForm)(
+            Sub(f)
+                f.TAB_Data.SelectedTab = f.TAB_PumpData
+                For Each Cell As String() In {New String() {"3", "1", "0"}, New String() {"3", "2", "10"}, New String() {"4", "1", "2"}, New String() {"4", "2", "8.6"}, New String() {"5", "1", "4"}, New String() {"5", "2", "6.4"}}
+                    f.GRD_Data.StartEditing(CInt(Cell(0)), CInt(Cell(1)))
+                    f.GRD_Data.EditText = Cell(2)
+                    f.GRD_Data.FinishEditing(True)
+                Next
+                f.BTN_PerformCurveFit.PerformClick()
+                f.BTN_OK.PerformClick()
+            End Sub)
+        OpenJunctionWindow(J)
+        Assert.Empty(Dialogs.Messages)
+        Assert.Equal("lbm/sec", JctObj(J).JPump.FlowUnits)
+        Assert.Equal("psid", JctObj(J).JPump.PressureUnits)
+    End Sub
+
     ' Edit, Global Junction Edit, Valves: the valve window gives the edit junction K 3.75, and only
     ' the constant loss row, applied to both valves (one held K 1.5), sets it in each.
     <Fact>
@@ -260,6 +287,36 @@ Public Class JunctionFormsTests
             Assert.Equal(1, JctObj(V).JValve.LossType)
             Assert.Equal(3.75!, JctObj(V).JValve.LossValueUser)
         Next
+    End Sub
+
+    ' Edit, Global Junction Edit, Tanks: the tank window gives the edit junction 20 psia, and the
+    ' Pressure row, applied to the tank, sets it there.
+    <Fact>
+    Public Sub GlobalJunctionEditSetsATanksPressure()
+        BuildTwoPressureModel()
+        Dim T As Integer = AddJunctionBetween(JunctionTypeEnum.TANK)
+        Dialogs.Answer(Of GlobalJctForm)(
+            Sub(f)
+                f.BTN_OpenSpecWindow.PerformClick()
+                With f.GRD_SpecificJctChanges
+                    For Row As Integer = 0 To .Rows - 1
+                        If .TextMatrix(Row, 3) = "Pressure" Then .Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpChecked, Row, 1) = C1.Win.C1FlexGrid.Classic.CellCheckedSettings.flexChecked
+                    Next
+                End With
+                f.BTN_Select_All.PerformClick()
+                f.BTN_ApplyChanges.PerformClick()
+                f.BTN_OK.PerformClick()
+            End Sub)
+        Dialogs.Answer(Of TankForm)(
+            Sub(f)
+                Change_ComboBox_ListIndex(f.CMB_TankPressureUnits, "psia", False, False, False)
+                f.TXT_TankPressure.Text = "20"
+                f.BTN_OK.PerformClick()
+            End Sub)
+        FORMMenus.TB_EDIT_GLOBALJCTRESERVOIR.PerformClick()
+        Assert.Equal({"Changes completed."}, Dialogs.Messages)
+        Assert.Equal(20.0!, JctObj(T).JTank.SurfacePressure)
+        Assert.Equal("psia", JctObj(T).JTank.SurfacePressureUnits)
     End Sub
 
     ' The Periodic Pressure box on the periodic frame's caption locks the frame's entries when
