@@ -138,7 +138,7 @@ Partial Module JUNCTION
             Case solnModelAreaOptionsEnum.bamReducedDownstream ' bae d/s reduced Pipe
                 If DownPipeIndex > 0 Then BaseArea = PipeObj(DownPipeIndex).Area(GlobalMod.diaChangeEnum.diaInputReduced)
 
-            Case solnModelAreaOptionsEnum.bamUserDefinedDiameter '   bae User Base Area
+            Case solnModelAreaOptionsEnum.bamUserDefinedArea '   bae User Base Area
                 If Source = 0 Then
                     ' This entry is taken as an area and converted with the squared-unit factor.
                     BaseArea = CSingle(SourceForm.cTXT_UserBaseArea.Text, False, False) * Convert_To_Feet_Squared(SourceForm.cCMB_UserBaseAreaUnits.Text)
@@ -147,7 +147,7 @@ Partial Module JUNCTION
                         BaseArea = .BaseAreaValue * Convert_To_Feet_Squared(.BaseAreaUnits)
                     End With
                 End If
-            Case solnModelAreaOptionsEnum.bamUserDefinedArea '   bae Calculated Base Area From User Diameter
+            Case solnModelAreaOptionsEnum.bamUserDefinedDiameter '   bae Calculated Base Area From User Diameter
                 If Source = 0 Then
                     PipeDiameter = CSingle(SourceForm.cTXT_UserBaseArea.Text, False, False) * Convert_To_Feet(SourceForm.cCMB_UserBaseAreaUnits.Text)
                     ' 0.785398175 is pi/4, giving area from diameter. A 2 ft entry gives 3.1416

@@ -451,7 +451,7 @@ ShowErrMessage:
     End Function
     ''' <summary>
     ''' Checks the flow area (or diameter) typed, offering a negative entry back with its sign
-    ''' flipped and clearing a zero or unreadable one, then recomputes the area ratios.
+    ''' flipped and clearing a zero or unreadable one, then recomputes the area ratios and the loss.
     ''' </summary>
     Private Sub TXT_FlowArea_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles TXT_FlowArea.Leave
         Dim Msg As String
@@ -472,6 +472,7 @@ ShowErrMessage:
         End If
 
         FindAreaDimensions()
+        UpdateLossValue()
         Exit Sub
 
 Restart:

@@ -177,8 +177,8 @@ Module SolveMod
     Private JctNodeIn() As Integer
     Private JctNodeOut() As Integer
     Private JctNodeExit() As Integer 'fixed node of the known pressure a junction discharges to (ExitBoundary)
-    Private TeeLegNode(,) As Integer 'tee or wye, pipe 1 to 3: the node at that pipe's end
-    Private TeeLegElem(,) As Integer 'tee or wye, pipe 1 to 3: the leg element from that node
+    Private TeeLegNode(,) As Integer 'tee or wye, pipe 1 to 3 (a branch with a K, each pipe): the node at that pipe's end
+    Private TeeLegElem(,) As Integer 'tee or wye, pipe 1 to 3 (a branch with a K, each pipe): the leg element from that node
 
     Private NumElems As Integer
     Private ElemKind() As Integer '1 = pipe, 2 = junction loss, 3 = pump or compressor, 4 = control valve, 5 = relief valve, 6 = tee or wye leg
@@ -191,7 +191,8 @@ Module SolveMod
     Private ElemArea() As Double
     Private ElemMdot() As Double
     Private ElemFf() As Double
-    Private ElemState() As Integer 'control valve state that the element's end pressures call for (ControlValveFlow)
+    Private ElemState() As Integer 'control or relief valve state that the element's end pressures call for (ControlValveFlow, ReliefValveFlow)
+    Private ElemHeld() As Integer 'relief valve: the state it is held in, 0 holding its set pressure, 1 closed, 2 fully open (ReliefValveFlow)
     Private PipeElem() As Integer
 
     Private NumLegs As Integer
@@ -614,8 +615,9 @@ Module SolveMod
     ''' outlet side. Tanks and assigned-pressure junctions fix their node pressure; assigned-flow
     ''' junctions add an external flow; a junction that discharges to a known pressure
     ''' (ExitBoundary) gets a fixed node at that pressure and its loss or relief valve as an
-    ''' element to it; a tee or wye with the detailed loss model gets a node at each pipe's end,
-    ''' joined to its own node by a leg element that takes the tee's loss of that leg.
+    ''' element to it; a tee or wye with the detailed loss model, and a branch with a K for any of
+    ''' its pipes, gets a node at each pipe's end, joined to its own node by a leg element that
+    ''' takes the loss of that leg (UpdateTeeLosses).
     ''' </summary>
     Private Function BuildNetwork(ByRef Msg As String) As Boolean
         Dim j, p, n, e As Integer
@@ -629,31 +631,36 @@ Module SolveMod
         Dim PExit, TExit As Double
 
         Msg = ""
+        Dim MaxLegs As Integer = 3
+        For j = 1 To MaxJctIndex
+            If JctObj(j) IsNot Nothing Then MaxLegs = Math.Max(MaxLegs, JctObj(j).NumberOfPipes)
+        Next j
         ReDim JctNodeIn(MaxJctIndex)
         ReDim JctNodeOut(MaxJctIndex)
         ReDim JctNodeExit(MaxJctIndex)
-        ReDim TeeLegNode(MaxJctIndex, 3)
-        ReDim TeeLegElem(MaxJctIndex, 3)
-        ReDim NodeP(4 * MaxJctIndex + 1)
-        ReDim NodeT(4 * MaxJctIndex + 1)
-        ReDim NodeFixed(4 * MaxJctIndex + 1)
-        ReDim NodeFlowIn(4 * MaxJctIndex + 1)
-        ReDim NodeFlowInT(4 * MaxJctIndex + 1)
-        ReDim NodeElev(4 * MaxJctIndex + 1)
-        ReDim NodeJct(4 * MaxJctIndex + 1)
-        ReDim NodeActive(4 * MaxJctIndex + 1)
-        ReDim NodeEqn(4 * MaxJctIndex + 1)
-        ReDim ElemKind(MaxPipeIndex + 4 * MaxJctIndex + 1)
-        ReDim ElemObj(MaxPipeIndex + 4 * MaxJctIndex + 1)
-        ReDim ElemFrom(MaxPipeIndex + 4 * MaxJctIndex + 1)
-        ReDim ElemTo(MaxPipeIndex + 4 * MaxJctIndex + 1)
-        ReDim ElemK(MaxPipeIndex + 4 * MaxJctIndex + 1)
-        ReDim ElemLaw(MaxPipeIndex + 4 * MaxJctIndex + 1)
-        ReDim ElemOffset(MaxPipeIndex + 4 * MaxJctIndex + 1)
-        ReDim ElemArea(MaxPipeIndex + 4 * MaxJctIndex + 1)
-        ReDim ElemMdot(MaxPipeIndex + 4 * MaxJctIndex + 1)
-        ReDim ElemFf(MaxPipeIndex + 4 * MaxJctIndex + 1)
-        ReDim ElemState(MaxPipeIndex + 4 * MaxJctIndex + 1)
+        ReDim TeeLegNode(MaxJctIndex, MaxLegs)
+        ReDim TeeLegElem(MaxJctIndex, MaxLegs)
+        ReDim NodeP(4 * MaxJctIndex + 2 * MaxPipeIndex + 1)
+        ReDim NodeT(4 * MaxJctIndex + 2 * MaxPipeIndex + 1)
+        ReDim NodeFixed(4 * MaxJctIndex + 2 * MaxPipeIndex + 1)
+        ReDim NodeFlowIn(4 * MaxJctIndex + 2 * MaxPipeIndex + 1)
+        ReDim NodeFlowInT(4 * MaxJctIndex + 2 * MaxPipeIndex + 1)
+        ReDim NodeElev(4 * MaxJctIndex + 2 * MaxPipeIndex + 1)
+        ReDim NodeJct(4 * MaxJctIndex + 2 * MaxPipeIndex + 1)
+        ReDim NodeActive(4 * MaxJctIndex + 2 * MaxPipeIndex + 1)
+        ReDim NodeEqn(4 * MaxJctIndex + 2 * MaxPipeIndex + 1)
+        ReDim ElemKind(3 * MaxPipeIndex + 4 * MaxJctIndex + 1)
+        ReDim ElemObj(3 * MaxPipeIndex + 4 * MaxJctIndex + 1)
+        ReDim ElemFrom(3 * MaxPipeIndex + 4 * MaxJctIndex + 1)
+        ReDim ElemTo(3 * MaxPipeIndex + 4 * MaxJctIndex + 1)
+        ReDim ElemK(3 * MaxPipeIndex + 4 * MaxJctIndex + 1)
+        ReDim ElemLaw(3 * MaxPipeIndex + 4 * MaxJctIndex + 1)
+        ReDim ElemOffset(3 * MaxPipeIndex + 4 * MaxJctIndex + 1)
+        ReDim ElemArea(3 * MaxPipeIndex + 4 * MaxJctIndex + 1)
+        ReDim ElemMdot(3 * MaxPipeIndex + 4 * MaxJctIndex + 1)
+        ReDim ElemFf(3 * MaxPipeIndex + 4 * MaxJctIndex + 1)
+        ReDim ElemState(3 * MaxPipeIndex + 4 * MaxJctIndex + 1)
+        ReDim ElemHeld(3 * MaxPipeIndex + 4 * MaxJctIndex + 1)
         ReDim PipeElem(MaxPipeIndex)
         NumNodes = 0
         NumElems = 0
@@ -758,9 +765,9 @@ Module SolveMod
                 ElemK(NumElems) = JunctionLossK(j, IsLaw)
                 ElemLaw(NumElems) = IsLaw
                 ElemArea(NumElems) = JctLossArea(j)
-            ElseIf JctObj(j).JctType = JunctionTypeEnum.TEE_AND_WYE AndAlso JctObj(j).NumberOfPipes = 3 AndAlso JctObj(j).JTeeWye.LossType = 1 Then
+            ElseIf (JctObj(j).JctType = JunctionTypeEnum.TEE_AND_WYE AndAlso JctObj(j).NumberOfPipes = 3 AndAlso JctObj(j).JTeeWye.LossType = 1) Or (JctObj(j).JctType = JunctionTypeEnum.BRANCH AndAlso Enumerable.Range(1, JctObj(j).NumberOfPipes).Any(Function(i) JctObj(j).JBranch.K_In(i) > 0 Or JctObj(j).JBranch.K_Out(i) > 0)) Then
                 If NodeFixed(JctNodeIn(j)) Or JctObj(j).SpecialConditionSolver > 0 Then Continue For
-                For Leg As Integer = 1 To 3
+                For Leg As Integer = 1 To JctObj(j).NumberOfPipes
                     NumNodes += 1
                     TeeLegNode(j, Leg) = NumNodes
                     NodeJct(NumNodes) = j
@@ -858,7 +865,7 @@ Module SolveMod
     ''' <summary>Node at the end of pipe PipeIndex that touches junction JctIndex.</summary>
     Private Function PipeEndNode(ByVal PipeIndex As Integer, ByVal JctIndex As Integer) As Integer
         If TeeLegNode(JctIndex, 1) > 0 Then
-            For k As Integer = 1 To 3
+            For k As Integer = 1 To JctObj(JctIndex).NumberOfPipes
                 If JctObj(JctIndex).PipeIndex(k) = PipeIndex Then Return TeeLegNode(JctIndex, k)
             Next k
         End If
@@ -881,7 +888,8 @@ Module SolveMod
     ''' (JctLossArea). Valves, check valves and relief valves give K directly or through Cv or Kv
     ''' (K = 891 d^4 / Cv^2 with d in inches); screens, venturis, bends, general components,
     ''' orifices and relief valves their K referenced to their base area (JctBaseArea), or the K
-    ''' of their discharge coefficient (K_Orifice_From_Cd); a spray the K of its CdA; area changes
+    ''' of their discharge coefficient (K_Orifice_From_Cd); a spray and an exit orifice given by
+    ''' its Cd the K of its CdA, (A/CdA)^2; area changes
     ''' and heat exchangers with a loss coefficient their solver loss value, a control valve its
     ''' fully open K (FullyOpenK). The loss models the windows number 3 (resistance curve), the
     ''' 3-K and equivalent length bends and the fire sprinkler K give no K but IsLaw True: their
@@ -942,7 +950,9 @@ Module SolveMod
                     End If
                     IsLaw = (.JVenturi.LossType = 3)
                 Case JunctionTypeEnum.ORIFICE
-                    If .JOrifice.LossType = 0 Then 'Cd of the orifice
+                    If .JOrifice.LossType = 0 And .JOrifice.ExitType = -1 And .NumberOfPipes = 1 Then 'Cd of an exit orifice: the K of its CdA, as a spray's
+                        K = (A / (.JOrifice.LossValue(diaChangeEnum.diaSolver) * FlowAreaSqFt(.JOrifice.FlowAreaSolver, .JOrifice.FlowAreaUnits, .JOrifice.FlowAreaType))) ^ 2
+                    ElseIf .JOrifice.LossType = 0 Then 'Cd of the orifice
                         K = K_Orifice_From_Cd(.JOrifice.LossValue(diaChangeEnum.diaSolver), CSng(FlowAreaSqFt(.JOrifice.FlowAreaSolver, .JOrifice.FlowAreaUnits, .JOrifice.FlowAreaType) / A))
                     Else
                         K = .JOrifice.LossValue(diaChangeEnum.diaSolver) * (A / JctBaseArea(j, .JOrifice.BaseAreaType, .JOrifice.BaseAreaValue, .JOrifice.BaseAreaUnits)) ^ 2
@@ -1152,7 +1162,7 @@ Module SolveMod
                 Mdot = -A * Math.Sqrt(2 * RhoUp * GC * (PbF - PaF) / ElemK(e))
             End If
             If ElemKind(e) = 4 Then Return ControlValveFlow(e, Pa, Pb, Mdot)
-            If ElemKind(e) = 5 Then Return ReliefValveFlow(ElemObj(e), Pa, Mdot)
+            If ElemKind(e) = 5 Then Return ReliefValveFlow(e, Pa, Pb, Mdot)
             Return Mdot
         End If
 
@@ -1294,20 +1304,34 @@ Module SolveMod
     End Function
 
     ''' <summary>
-    ''' Mass flow (lbm/sec) through the relief valve of junction j for its inlet stagnation pressure
-    ''' Pa (psia) and the flow MOpen of the fully open valve: closed (no flow, none back) below its
-    ''' set pressure (CrackPressureSolver), open above it: CV_CONDUCTANCE * (Pa - set pressure),
-    ''' which holds the inlet at the set pressure, at most MOpen.
+    ''' Mass flow (lbm/sec) through the relief valve of element e for the stagnation pressures Pa
+    ''' at its inlet and Pb at its outlet (psia) and the flow MOpen of the fully open valve, in the
+    ''' state it is held in (ElemHeld), as a control valve's: holding its set pressure
+    ''' (CrackPressureSolver; a differential set pressure, in the pressure difference units offered
+    ''' when the valve is not balanced, is held as Pa - Pb) by CV_CONDUCTANCE * (Pa - set pressure),
+    ''' at most MOpen, closed (no flow) or fully open (MOpen). ElemState(e) is the state these
+    ''' pressures call for: closed below the set pressure, fully open when its flow is more than
+    ''' MOpen, else holding.
     ''' </summary>
-    Private Function ReliefValveFlow(ByVal j As Integer, ByVal Pa As Double, ByVal MOpen As Double) As Double
-        Return Math.Max(0, Math.Min(MOpen, CV_CONDUCTANCE * (Pa - JctObj(j).JReliefValve.CrackPressureSolver)))
+    Private Function ReliefValveFlow(ByVal e As Integer, ByVal Pa As Double, ByVal Pb As Double, ByVal MOpen As Double) As Double
+        Dim MSet As Double
+        With JctObj(ElemObj(e)).JReliefValve
+            If Not .UseRemoteSensing And IsUnitsInFamily(11, .CrackPressureUnits) Then Pa -= Pb
+            MSet = CV_CONDUCTANCE * (Pa - .CrackPressureSolver)
+        End With
+        ElemState(e) = If(MSet < 0, 1, If(MOpen < MSet, 2, 0))
+        If ElemHeld(e) = 1 Then Return 0
+        If ElemHeld(e) = 2 Then Return MOpen
+        Return Math.Min(MOpen, MSet)
     End Function
 
     ''' <summary>
     ''' Losses of the legs of every tee or wye with the detailed model from the last flows of its
     ''' pipes: the common leg (the largest flow, in or out alone) has none, each other leg the drop
     ''' K dP_c of TeeLegK (dP_c the dynamic pressure of the common leg at the junction's density),
-    ''' toward the junction for a leg flowing in and away from it for a leg flowing out.
+    ''' toward the junction for a leg flowing in and away from it for a leg flowing out. A branch
+    ''' with a K (its grid's K_Out for flow out of a pipe, K_In for flow into it) gives each of its
+    ''' pipes' legs the drop K of that pipe's own dynamic pressure at the junction's density.
     ''' </summary>
     Private Sub UpdateTeeLosses()
         Dim j, k, c, o, p As Integer
@@ -1315,6 +1339,17 @@ Module SolveMod
 
         For j = 1 To MaxJctIndex
             If JctObj(j) Is Nothing OrElse TeeLegNode(j, 1) = 0 Then Continue For
+            If JctObj(j).JctType = JunctionTypeEnum.BRANCH Then
+                'each pipe end its own K of its own dynamic pressure: K_Out flowing out of the pipe, K_In into it
+                Rho = JctInletDensity(j, NodeP(JctNodeIn(j)))
+                For k = 1 To JctObj(j).NumberOfPipes
+                    p = JctObj(j).PipeIndex(k)
+                    M(1) = 0
+                    If PipeElem(p) > 0 Then M(1) = If(PipeObj(p).DownstreamJctIndex = j, 1, -1) * ElemMdot(PipeElem(p))
+                    ElemOffset(TeeLegElem(j, k)) = Math.Sign(M(1)) * If(M(1) > 0, JctObj(j).JBranch.K_Out(k), JctObj(j).JBranch.K_In(k)) * M(1) * M(1) / (2 * Rho * ElemArea(TeeLegElem(j, k)) ^ 2 * GC) / 144
+                Next k
+                Continue For
+            End If
             c = 1
             'each leg's flow into the junction
             For k = 1 To 3
@@ -1557,8 +1592,9 @@ Module SolveMod
     ''' updated by an energy balance. Converged when the largest relative pressure change is
     ''' within the pressure tolerance and the largest node imbalance, relative to the flow through
     ''' the node (or to 1E-10 lbm/sec over the tolerance, the flow ElementFlow resolves, when that
-    ''' is larger), is within the flow tolerance (SolutionData), and every control valve is in the
-    ''' state that the converged pressures call for (ElemState; else it goes on in that state).
+    ''' is larger), is within the flow tolerance (SolutionData), and every control and relief valve
+    ''' is in the state that the converged pressures call for (ElemState; else it goes on in that
+    ''' state).
     ''' </summary>
     Private Sub SolveNetwork(ByVal ShowProgress As Boolean)
         Dim NumEqn, i, n, e, Iter, MaxIter As Integer
@@ -1720,11 +1756,14 @@ Module SolveMod
                 For e = 1 To NumElems
                     ElemMdot(e) = ElementFlow(e, NodeP(ElemFrom(e)), NodeP(ElemTo(e)), ElemFf(e))
                 Next e
-                'a control valve not in the state that these pressures call for goes on in that state
+                'a control or relief valve not in the state that these pressures call for goes on in that state
                 StateChanged = False
                 For e = 1 To NumElems
                     If ElemKind(e) = 4 AndAlso ElemState(e) <> JctObj(ElemObj(e)).JControlValve.SolverFailureState Then
                         JctObj(ElemObj(e)).JControlValve.SolverFailureState = ElemState(e)
+                        StateChanged = True
+                    ElseIf ElemKind(e) = 5 AndAlso ElemState(e) <> ElemHeld(e) Then
+                        ElemHeld(e) = ElemState(e)
                         StateChanged = True
                     End If
                 Next e
@@ -1935,7 +1974,8 @@ Module SolveMod
                 .TStaticOut = .TStagOut
                 .RhoIn = FluidDensity(.PStagIn, .TStagIn)
                 .K = 0
-                If JctNodeOut(j) <> JctNodeIn(j) Or JctNodeExit(j) > 0 Then .K = JunctionLossK(j)
+                Dim IsLaw As Boolean = False
+                If JctNodeOut(j) <> JctNodeIn(j) Or JctNodeExit(j) > 0 Then .K = JunctionLossK(j, IsLaw)
                 'flow balance: net flow leaving the junction into its pipes is the external flow
                 Dim k As Integer
                 Dim MIn As Double = 0, MOut As Double = 0
@@ -1970,6 +2010,8 @@ Module SolveMod
                 Next k
                 .MdotNet = MOut - MIn
                 .MdotThru = Math.Max(MIn, MOut)
+                'a loss given as a law of the flow: the K it applied, its drop over the dynamic pressure at its inlet
+                If IsLaw And .MdotThru > 0 Then .K = Math.Abs(.PStagIn - .PStagOut) * 144 * 2 * .RhoIn * GC * (JctLossArea(j) / .MdotThru) ^ 2
             End With
             If JctObj(j).JctType = JunctionTypeEnum.PUMP Then Call StorePumpResults(j)
             With JctObj(j)

@@ -183,6 +183,24 @@ Public Class SolverTests
         Assert.InRange(PipeResults(3).Mdot, 0.06872 * 0.999, 0.06872 * 1.001)
     End Sub
 
+    ' Branch, K 2.5 in its grid for the flow into pipe 2 (K - Flow into pipe): that pipe's end
+    ' takes the loss K (mdot/A)^2 / (2 rho gc) at the branch's density. Hand: mdot = 0.11503 lbm/s
+    ' (Re 120200, f 0.01732), pipe 1 ends at 17.877 psia and pipe 2 starts at 17.244 psia.
+    <Fact>
+    Public Sub BranchKFromItsGridTakesItsLoss()
+        Dim j As Integer = BuildJunctionModel(JunctionTypeEnum.BRANCH, 1)
+        SetInWindow(Of BranchForm)(j, Sub(f)
+                                          f.GRD_PipeData.TextMatrix(2, 2) = "2.5"
+                                          f.BTN_OK.PerformClick()
+                                      End Sub)
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(PipeResults(1).Mdot, 0.11503 * 0.999, 0.11503 * 1.001)
+        Assert.InRange(PipeResults(1).PStag2 - PipeResults(2).PStag1, 0.6329 * 0.998, 0.6329 * 1.002)
+    End Sub
+
     ' Internal relief valve, K 5 (LossType 1), set 15 psia: open, its inlet at 18.108 psia is above
     ' the set pressure, so it takes the K 5 loss, 0.10843 lbm/s. Set 25 psia: closed, no flow, the
     ' inlet side at 20 and the outlet side at 14.7 psia. (The relief valve window's pages hold no
@@ -213,6 +231,85 @@ Public Class SolverTests
         Assert.InRange(PipeResults(1).Mdot, -0.0000000001, 0.0000000001)
         Assert.InRange(JctResults(j).PStagIn, 19.999, 20.001)
         Assert.InRange(JctResults(j).PStagOut, 14.699, 14.701)
+    End Sub
+
+    ' Internal relief valve, K 5, differential set pressure (psid, the units offered when it is not
+    ' balanced): set 2 psid, it opens to hold 2 psid across it (fully open it would drop 1.11 psid,
+    ' closed 5.3), 0.095075 lbm/s as the pressure drop control valve's; set 6 psid, closed.
+    <Fact>
+    Public Sub ReliefValveHoldsItsDifferentialSetPressureAndClosesBelowIt()
+        Dim j As Integer = BuildJunctionModel(JunctionTypeEnum.RELIEF_VALVE, 1)
+        With JctObj(j).JReliefValve
+            .ValveType = 1
+            .LossType = 1
+            .LossValueUser = 5
+            .CrackPressureType = 1
+            .CrackPressure = 2
+            .CrackPressureUnits = "psid"
+        End With
+        SetModelStatus(False, True, False)
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(PipeResults(1).Mdot, 0.095075 * 0.999, 0.095075 * 1.001)
+        Assert.InRange(JctResults(j).PStagIn - JctResults(j).PStagOut, 1.999, 2.001)
+
+        JctObj(j).JReliefValve.CrackPressure = 6
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(PipeResults(1).Mdot, -0.0000000001, 0.0000000001)
+        Assert.InRange(JctResults(j).PStagIn, 19.999, 20.001)
+    End Sub
+
+    ' Sharp-edged orifice whose flow area (half the pipe's) is typed last, after the K factor
+    ' option: leaving the box gives the window's K, (1 - 0.5 + 0.707 x 0.5^0.375)^2 / 0.5^2 =
+    ' 4.3695. Hand: mdot = 0.10997 lbm/s (Re 114910, f 0.01748).
+    <Fact>
+    Public Sub OrificeAreaTypedLastGivesItsK()
+        Dim j As Integer = BuildJunctionModel(JunctionTypeEnum.ORIFICE, 1)
+        SetInWindow(Of OrificeForm)(j, Sub(f)
+                                           f.OPT_OrificeType_Sharp.Checked = True
+                                           f.OPT_Loss_KConstant.Checked = True
+                                           f.OPT_FlowAreaType_Area.Checked = True
+                                           f.CMB_FlowAreaUnits.Text = "feet2"
+                                           f.TXT_FlowArea.Text = "0.00392699"
+                                           GetType(Control).GetMethod("OnLeave", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.TXT_FlowArea, {EventArgs.Empty})
+                                           f.BTN_OK.PerformClick()
+                                       End Sub)
+        Assert.InRange(JctObj(j).JOrifice.LossValueUser, 4.3695 - 0.001, 4.3695 + 0.001)
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(PipeResults(1).Mdot, 0.10997 * 0.999, 0.10997 * 1.001)
+    End Sub
+
+    ' Exit orifice on one pipe, Cd 0.6 of a 0.0039270 ft2 flow area, exit 14.7 psia: it discharges
+    ' as the spray of the same CdA, K = (0.007854/0.0023562)^2 = 11.111 (not the in-line orifice's
+    ' 4.1667), 0.11895 lbm/s with its inlet at 17.732 psia.
+    <Fact>
+    Public Sub ExitOrificeByCdDischargesAsItsCdA()
+        Dim j As Integer = BuildJunctionModel(JunctionTypeEnum.ORIFICE, 0)
+        SetInWindow(Of OrificeForm)(j, Sub(f)
+                                           f.OPT_OrificeType_User.Checked = True
+                                           f.OPT_Loss_Cd.Checked = True
+                                           f.TXT_Loss.Text = "0.6"
+                                           f.OPT_FlowAreaType_Area.Checked = True
+                                           f.TXT_FlowArea.Text = "0.00392699"
+                                           f.CMB_FlowAreaUnits.Text = "feet2"
+                                           f.CHK_ExitOrifice.CheckState = CheckState.Checked
+                                           f.TXT_BackPressure.Text = "14.7"
+                                           f.CMB_BackPressureUnits.Text = "psia"
+                                           f.BTN_OK.PerformClick()
+                                       End Sub)
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(PipeResults(1).Mdot, 0.11895 * 0.999, 0.11895 * 1.001)
+        Assert.InRange(JctResults(j).PStagIn, 17.732 - 0.002, 17.732 + 0.002)
     End Sub
 
     ' Spray nozzle on one pipe, Cd 0.6 of a 0.0039270 ft2 flow area (CdA 0.0023562 ft2), exit
