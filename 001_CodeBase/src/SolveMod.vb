@@ -192,7 +192,7 @@ Module SolveMod
     Private ElemMdot() As Double
     Private ElemFf() As Double
     Private ElemState() As Integer 'control or relief valve state that the element's end pressures call for (ControlValveFlow, ReliefValveFlow)
-    Private ElemHeld() As Integer 'relief valve: the state it is held in, 0 holding its set pressure, 1 closed, 2 fully open (ReliefValveFlow)
+    Private ElemHeld() As Integer 'relief valve: the state it is held in, 0 closed (at the start), 1 holding its set pressure, 2 fully open (ReliefValveFlow)
     Private PipeElem() As Integer
 
     Private NumLegs As Integer
@@ -1306,12 +1306,12 @@ Module SolveMod
     ''' <summary>
     ''' Mass flow (lbm/sec) through the relief valve of element e for the stagnation pressures Pa
     ''' at its inlet and Pb at its outlet (psia) and the flow MOpen of the fully open valve, in the
-    ''' state it is held in (ElemHeld), as a control valve's: holding its set pressure
-    ''' (CrackPressureSolver; a differential set pressure, in the pressure difference units offered
-    ''' when the valve is not balanced, is held as Pa - Pb) by CV_CONDUCTANCE * (Pa - set pressure),
-    ''' at most MOpen, closed (no flow) or fully open (MOpen). ElemState(e) is the state these
-    ''' pressures call for: closed below the set pressure, fully open when its flow is more than
-    ''' MOpen, else holding.
+    ''' state it is held in (ElemHeld), as a control valve's: closed (no flow), holding its set
+    ''' pressure (CrackPressureSolver; a differential set pressure, in the pressure difference units
+    ''' offered when the valve is not balanced, is held as Pa - Pb) by CV_CONDUCTANCE * (Pa - set
+    ''' pressure), at most MOpen, or fully open (MOpen). ElemState(e) is the state these pressures
+    ''' call for: closed below the set pressure, fully open when the holding flow is more than
+    ''' MOpen (a closed valve opens by holding first), else holding.
     ''' </summary>
     Private Function ReliefValveFlow(ByVal e As Integer, ByVal Pa As Double, ByVal Pb As Double, ByVal MOpen As Double) As Double
         Dim MSet As Double
@@ -1319,8 +1319,8 @@ Module SolveMod
             If Not .UseRemoteSensing And IsUnitsInFamily(11, .CrackPressureUnits) Then Pa -= Pb
             MSet = CV_CONDUCTANCE * (Pa - .CrackPressureSolver)
         End With
-        ElemState(e) = If(MSet < 0, 1, If(MOpen < MSet, 2, 0))
-        If ElemHeld(e) = 1 Then Return 0
+        ElemState(e) = If(MSet < 0, 0, If(MOpen < MSet And ElemHeld(e) > 0, 2, 1))
+        If ElemHeld(e) = 0 Then Return 0
         If ElemHeld(e) = 2 Then Return MOpen
         Return Math.Min(MOpen, MSet)
     End Function
