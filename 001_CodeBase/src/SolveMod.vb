@@ -1741,13 +1741,27 @@ Module SolveMod
 
     ''' <summary>
     ''' Energy balance with adiabatic pipes: the stagnation temperature of a free node is the
-    ''' flow-weighted mean of the stagnation temperatures of all streams entering it. Repeated
-    ''' until the temperatures settle (a node's inflow may come from another free node).
+    ''' flow-weighted mean of the stagnation temperatures of all streams entering it, a stream
+    ''' through a pump or compressor raised by its compression (CompressorTempRise); the node
+    ''' downstream of a heat exchanger (its own node, or the outlet of its loss element) takes its
+    ''' heat (HeatExchangerOutletT). Repeated until the temperatures settle (a node's inflow may
+    ''' come from another free node).
     ''' </summary>
     Private Sub BalanceEnergy()
-        Dim Sweep, n, e As Integer
+        Dim Sweep, n, e, j As Integer
         Dim SumM(), SumMT() As Double
+        Dim HeatJct(NumNodes) As Integer
         Dim MaxChange, NewT As Double
+
+        For n = 1 To NumNodes
+            j = NodeJct(n)
+            If JctObj(j).JctType = JunctionTypeEnum.HEAT_EXCH And JctNodeIn(j) = JctNodeOut(j) And JctNodeExit(j) = 0 Then HeatJct(n) = j
+        Next n
+        For e = 1 To NumElems
+            If ElemKind(e) >= 2 And ElemKind(e) <= 5 AndAlso JctObj(ElemObj(e)).JctType = JunctionTypeEnum.HEAT_EXCH Then
+                If ElemMdot(e) >= 0 Then HeatJct(ElemTo(e)) = ElemObj(e) Else HeatJct(ElemFrom(e)) = ElemObj(e)
+            End If
+        Next e
 
         For Sweep = 1 To NumNodes + 2
             ReDim SumM(NumNodes)
@@ -1761,7 +1775,7 @@ Module SolveMod
             For e = 1 To NumElems
                 If ElemMdot(e) > 0 Then
                     SumM(ElemTo(e)) += ElemMdot(e)
-                    SumMT(ElemTo(e)) += ElemMdot(e) * NodeT(ElemFrom(e))
+                    SumMT(ElemTo(e)) += ElemMdot(e) * (NodeT(ElemFrom(e)) + If(ElemKind(e) = 3, CompressorTempRise(ElemObj(e), ElemMdot(e), ElemFrom(e), ElemTo(e)), 0))
                 ElseIf ElemMdot(e) < 0 Then
                     SumM(ElemFrom(e)) -= ElemMdot(e)
                     SumMT(ElemFrom(e)) -= ElemMdot(e) * NodeT(ElemTo(e))
@@ -1771,6 +1785,7 @@ Module SolveMod
             For n = 1 To NumNodes
                 If Not NodeFixed(n) And SumM(n) > 0 Then
                     NewT = SumMT(n) / SumM(n)
+                    If HeatJct(n) > 0 Then NewT = HeatExchangerOutletT(HeatJct(n), NewT, SumM(n))
                     MaxChange = Math.Max(MaxChange, Math.Abs(NewT - NodeT(n)))
                     NodeT(n) = NewT
                 End If
@@ -1778,6 +1793,42 @@ Module SolveMod
             If MaxChange < 0.000001 Then Exit For
         Next Sweep
     End Sub
+
+    ''' <summary>
+    ''' Stagnation temperature rise (deg. R) of the gas through pump or compressor station j at the
+    ''' flow Mdot (lbm/sec) from its inlet node a to its outlet node b, for the compression ratio r
+    ''' of their stagnation pressures: T1 (r^((n-1)/n) - 1) for a polytropic compression
+    ''' (ThermalEffType 1, n the polytropic constant), else the isentropic rise T1 (r^((k-1)/k) - 1)
+    ''' over the efficiency (PumpEfficiency; 100 percent for an adiabatic compression).
+    ''' </summary>
+    Private Function CompressorTempRise(ByVal j As Integer, ByVal Mdot As Double, ByVal a As Integer, ByVal b As Integer) As Double
+        Dim R As Double = NodeP(b) / NodeP(a)
+        Dim N As Double = JctObj(j).JPump.PolytropicConstant
+        Dim Eff As Double = 1
+
+        If R <= 1 Then Return 0
+        If JctObj(j).JPump.ThermalEffType = 1 And N > 1 Then Return NodeT(a) * (R ^ ((N - 1) / N) - 1)
+        If JctObj(j).JPump.ThermalEffType = 2 Then Eff = PumpEfficiency(j, Mdot, PumpSpeed(j, Mdot, NodeP(a), NodeP(b) - NodeP(a)), FluidDensity(NodeP(a), NodeT(a)))
+        Return NodeT(a) * (R ^ ((FluidGamma - 1) / FluidGamma) - 1) / Eff
+    End Function
+
+    ''' <summary>
+    ''' Stagnation temperature (deg. R) leaving heat exchanger j for the flow Mdot (lbm/sec) entering
+    ''' it at TIn: TIn raised by its heat rate (Btu/sec) over mdot cp, by its temperature rise or by
+    ''' its enthalpy rise over cp, or its controlled discharge temperature (a static one taken as
+    ''' the stagnation temperature); the types that exchange heat with a second stream leave TIn.
+    ''' </summary>
+    Private Function HeatExchangerOutletT(ByVal j As Integer, ByVal TIn As Double, ByVal Mdot As Double) As Double
+        With JctObj(j).JHeatExch
+            Select Case .HexType
+                Case HexEnum.HexHeatInConstant : Return TIn + .HeatRateSolver / (Mdot * GasCp())
+                Case HexEnum.HexControlledDischargeTempStatic, HexEnum.HexControlledDischargeTempStag : If .DischargeTemperatureSolver > 0 Then Return .DischargeTemperatureSolver
+                Case HexEnum.HexTemperatureStagRise : Return TIn + .TemperatureRiseSolver
+                Case HexEnum.HexEnthalpyStagRise : Return TIn + .EnthalpyRiseSolver / GasCp()
+            End Select
+        End With
+        Return TIn
+    End Function
 
     ''' <summary>Gaussian elimination with partial pivoting; B is replaced by the solution.</summary>
     Private Function SolveLinear(ByRef A(,) As Double, ByRef B() As Double, ByVal N As Integer) As Boolean
@@ -1991,14 +2042,12 @@ Module SolveMod
     ''' and stagnation states. The ideal power is the isentropic one, mdot cp T1 (r^((k-1)/k) - 1)
     ''' for the compression ratio r; the power is that for an adiabatic compression
     ''' (ThermalEffType 0), mdot n/(n-1) R T1 (r^((n-1)/n) - 1) for a polytropic one (1, n the
-    ''' polytropic constant), and the ideal power over the efficiency (the efficiency curve of the
-    ''' configuration in use at the flow of one pump at the curve's speed, a percent when above 1,
-    ''' else the nominal efficiency) when it uses the efficiency data (2). The overall efficiency
-    ''' is the ideal power over the power.
+    ''' polytropic constant), and the ideal power over the efficiency (PumpEfficiency) when it uses
+    ''' the efficiency data (2). The overall efficiency is the ideal power over the power.
     ''' </summary>
     Private Sub StorePumpResults(ByVal j As Integer)
         Dim Pump As CJctPump = JctObj(j).JPump
-        Dim R, Ideal, N, Eff, Flow As Double
+        Dim R, Ideal, N As Double
         With JctResults(j)
             If .PStagIn <= 0 Then Exit Sub
             R = .PStagOut / .PStagIn
@@ -2007,21 +2056,32 @@ Module SolveMod
             .Power = Ideal
             N = Pump.PolytropicConstant
             If Pump.ThermalEffType = 1 And N > 1 Then .Power = .MdotThru * N / (N - 1) * FluidRg * .TStagIn * (R ^ ((N - 1) / N) - 1) / FT_LBF_PER_BTU
-            If Pump.ThermalEffType = 2 Then
-                If Pump.CurrentConfig > 0 And Pump.CurrentConfig <= Pump.NumConfigs AndAlso Pump.PumpConfig(Pump.CurrentConfig).EffCurveFitType = 1 Then
-                    Flow = .MdotThru / Pump.NumberParallelPumps / If(.Speed > 0, .Speed, 1)
-                    If Pump.FlowType = 1 Then Flow = Flow * Convert_from_lbm_s(Pump.FlowUnits) Else Flow = Flow / .RhoIn * Convert_From_CFS(Pump.FlowUnits)
-                    For k As Integer = 0 To Pump.PumpConfig(Pump.CurrentConfig).NumEffCurveFitConsts - 1
-                        Eff += Pump.PumpConfig(Pump.CurrentConfig).EffCurveFitConstant(k) * Flow ^ k
-                    Next k
-                    If Eff > 1 Then Eff = Eff / 100
-                End If
-                If Eff <= 0 Then Eff = Pump.NominalEfficiencyDecimal
-                If Eff > 0 Then .Power = Ideal / Eff
-            End If
+            If Pump.ThermalEffType = 2 Then .Power = Ideal / PumpEfficiency(j, .MdotThru, .Speed, .RhoIn)
             .Efficiency = If(.Power > 0, Ideal / .Power, 0)
         End With
     End Sub
+
+    ''' <summary>
+    ''' Efficiency (a fraction) from the efficiency data of pump or compressor station j at the flow
+    ''' Mdot (lbm/sec), the speed Speed (a fraction of the curve's) and the inlet density RhoIn
+    ''' (lbm/ft3): the efficiency curve of the configuration in use at the flow of one pump at the
+    ''' curve's speed, a percent when above 1, else the nominal efficiency; 1 when neither is given.
+    ''' </summary>
+    Private Function PumpEfficiency(ByVal j As Integer, ByVal Mdot As Double, ByVal Speed As Double, ByVal RhoIn As Double) As Double
+        Dim Pump As CJctPump = JctObj(j).JPump
+        Dim Eff, Flow As Double
+
+        If Pump.CurrentConfig > 0 And Pump.CurrentConfig <= Pump.NumConfigs AndAlso Pump.PumpConfig(Pump.CurrentConfig).EffCurveFitType = 1 Then
+            Flow = Mdot / Pump.NumberParallelPumps / If(Speed > 0, Speed, 1)
+            If Pump.FlowType = 1 Then Flow = Flow * Convert_from_lbm_s(Pump.FlowUnits) Else Flow = Flow / RhoIn * Convert_From_CFS(Pump.FlowUnits)
+            For k As Integer = 0 To Pump.PumpConfig(Pump.CurrentConfig).NumEffCurveFitConsts - 1
+                Eff += Pump.PumpConfig(Pump.CurrentConfig).EffCurveFitConstant(k) * Flow ^ k
+            Next k
+            If Eff > 1 Then Eff = Eff / 100
+        End If
+        If Eff <= 0 Then Eff = Pump.NominalEfficiencyDecimal
+        Return If(Eff > 0, Eff, 1)
+    End Function
 
     ''' <summary>
     ''' Static state at a pipe end from the stagnation state and the mass flow, by the perfect-gas

@@ -242,11 +242,12 @@ Public Class SolverTests
 
     ' Two compressors in parallel, each rising 3 - 100 q^2 psid (q lbm/sec) at its curve's speed,
     ' their speed controlled to hold the discharge at 17 psia stagnation; inlet 14.7 psia, outlet 16
-    ' psia. Hand: pipe 2 from 17 to 16 psia carries 0.070452 lbm/s (Re 73620, f 0.01920); pipe 1
-    ' then drops 14.7 to 13.5254 psia, so the rise is 3.4746 psid at q = 0.035226 for each: by the
-    ' affinity laws 3.4746 = s^2 (3 - 100 (q/s)^2) = 3 s^2 - 0.12409, s = 1.0952 (109.52 %). Power
-    ' (adiabatic): mdot cp T1 (r^(0.4/1.4) - 1) with cp = 0.23995 Btu/lbm-R, r = 17/13.5254 =
-    ' 1.25690: 0.070452 x 0.23995 x 527.67 x 0.067568 = 0.60224 Btu/s = 0.8519 hp, efficiency 100 %.
+    ' psia. Hand: pipe 1 drops 14.7 to 13.6139 psia and pipe 2, from 17 to 16 psia, carries the gas
+    ' at the compressors' outlet temperature T1 r^(0.4/1.4) = 562.24 R (r = 17/13.6139 = 1.24872):
+    ' both 0.067600 lbm/s (Re 70640 and 67280, f 0.01937 and 0.01957). The rise is 3.3861 psid at
+    ' q = 0.033800 for each: by the affinity laws 3.3861 = s^2 (3 - 100 (q/s)^2) = 3 s^2 - 0.11424,
+    ' s = 1.0802 (108.02 %). Power (adiabatic): mdot cp T1 (r^(0.4/1.4) - 1) with cp = 0.23997
+    ' Btu/lbm-R: 0.067600 x 0.23997 x 527.67 x 0.065520 = 0.56084 Btu/s = 0.7935 hp, efficiency 100 %.
     <Fact>
     Public Sub ControlledCompressorsInParallelHoldTheirDischargePressure()
         Dim j As Integer = BuildJunctionModel(JunctionTypeEnum.PUMP, 1)
@@ -285,11 +286,58 @@ Public Class SolverTests
         GetPumpSumOutputVars(1, {0, j}, Speed, pumpsumOutputEnum.pumpsumSpeed, "Percent")
         GetPumpSumOutputVars(1, {0, j}, Power, pumpsumOutputEnum.pumpsumOverallPower, "hp")
         GetPumpSumOutputVars(1, {0, j}, Eff, pumpsumOutputEnum.pumpsumOverallEff, "Percent")
-        Assert.InRange(PipeResults(2).Mdot, 0.070452 * 0.999, 0.070452 * 1.001)
+        Assert.InRange(PipeResults(2).Mdot, 0.0676 * 0.999, 0.0676 * 1.001)
         Assert.InRange(JctResults(j).PStagOut, 16.999, 17.001)
-        Assert.InRange(Speed(1), 109.52 - 0.05, 109.52 + 0.05)
-        Assert.InRange(Power(1), 0.8519 * 0.995, 0.8519 * 1.005)
+        Assert.InRange(Speed(1), 108.02 - 0.05, 108.02 + 0.05)
+        Assert.InRange(Power(1), 0.7935 * 0.995, 0.7935 * 1.005)
         Assert.InRange(Eff(1), 99.999, 100.001)
+    End Sub
+
+    ' Heat exchanger, K 5 and heat in 3 Btu/s on its window: its outlet takes T1 + Q/(mdot cp) (cp =
+    ' 3.5 R = 0.23997 Btu/lbm-R, ratio 1.4), and pipe 2 carries the gas at that temperature. Hand
+    ' (pipe 2 solved at the outlet temperature): mdot = 0.102485 lbm/s (Re 107090 and 91560, f
+    ' 0.01774 and 0.01833), junction inlet 18.303 psia, rise 3 / (0.102485 x 0.23997) = 121.99 R.
+    <Fact>
+    Public Sub HeatExchangerHeatInRaisesItsOutletTemperature()
+        Dim j As Integer = BuildJunctionModel(JunctionTypeEnum.HEAT_EXCH, 1)
+        SetInWindow(Of HexForm)(j, Sub(f)
+                                       f.OPT_Loss_KConstant.Checked = True
+                                       f.TXT_Loss.Text = "5"
+                                       f.TXT_Thermal_HeatFlowIn.Text = "3"
+                                       f.CMB_ThermalUnits_HeatFlowIn.Text = "Btu/s"
+                                       f.BTN_OK.PerformClick()
+                                   End Sub)
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(PipeResults(1).Mdot, 0.102485 * 0.999, 0.102485 * 1.001)
+        Assert.InRange(JctResults(j).TStagOut - JctResults(j).TStagIn, 121.99 * 0.999, 121.99 * 1.001)
+        Assert.InRange(PipeResults(2).TStag1, 649.66 - 0.2, 649.66 + 0.2)
+    End Sub
+
+    ' Compressor of a fixed compression ratio 1.4, adiabatic, from 14.7 to 16 psia: its outlet at
+    ' T1 r^((k-1)/k) = 527.67 x 1.4^(0.4/1.4) = 580.92 R, at which pipe 2 carries the gas. Hand:
+    ' compressor inlet 12.7077 psia, mdot = 0.092382 lbm/s (0.094371 with the gas left at T1).
+    <Fact>
+    Public Sub CompressorRaisesItsOutletTemperatureByItsCompression()
+        Dim j As Integer = BuildJunctionModel(JunctionTypeEnum.PUMP, 1)
+        JctObj(JctIndexFromTag(1)).JPresKnown.Pressure = 14.7
+        JctObj(JctIndexFromTag(3)).JPresKnown.Pressure = 16
+        ' What the compressor window's OK leaves for a fixed compression ratio, adiabatic.
+        With JctObj(j).JPump
+            .PumpType = 5
+            .DesignFlowHead = 1.4
+            .ThermalEffType = 0
+        End With
+        Assert.True(JctObj(j).IsJctDefined(False, False))
+        SetModelStatus(False, True, False)
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(JctResults(j).TStagOut, 580.92 - 0.05, 580.92 + 0.05)
+        Assert.InRange(PipeResults(2).Mdot, 0.092382 * 0.999, 0.092382 * 1.001)
     End Sub
 
     ' A constant pressure drop control valve set to 2 psid holds that drop. Hand: pipe 1 from 20 to
