@@ -515,6 +515,25 @@ Partial Public Class CFluid
   End Function
 
   ''' <summary>
+  ''' Density at Temperature (in TemperatureUnits) on the density table's curve Curve (from 0), in
+  ''' DensityTableUnits: its polynomial, or the raw data's column of that curve.
+  ''' </summary>
+  Public Function GetDensityTableValue(ByVal Curve As Integer, ByVal Temperature As Double) As Double
+    Dim Sum As Double = 0
+    Dim Power As Double = 1
+
+    If CurveFitType(fluidPropertyTypeEnum.fluidPropertyDensityTable) = curvefittypeEnums.curvefittypeXYInterpolation Then
+      If mvarRawDataSet Is Nothing Then Return 0
+      Return mvarRawDataSet.GetInterpolatedValue(CSng(Temperature), GetDensityTableRawDataFirstCol() + Curve)
+    End If
+    For i As Integer = 0 To NumCurveFitConsts(fluidPropertyTypeEnum.fluidPropertyDensityTable) - 1
+      Sum = Sum + CurveFitConstant(fluidPropertyTypeEnum.fluidPropertyDensityTable, i, Curve) * Power
+      Power = Power * Temperature
+    Next i
+    Return Sum
+  End Function
+
+  ''' <summary>
   ''' A polynomial sums its constants times the powers of the variable; the viscosity and vapor
   ''' pressure functions are the exponential of that sum; a data set fit interpolates the raw
   ''' data's column of the property; a constant is the first constant.

@@ -76,7 +76,7 @@ Partial Friend Class CreateMixtureForm
             ' fraction (0–1) for each component. For example, "Mix,1,2,A,10,0.7,B,20,0.3".
             PrintString = TXT_NewMixtureName.Text & "," & CStr(GetOption(FORM_SystemProperties.FRM_MixFractionBasis, -1)) & "," & TempMixFluid.CPNumFluidsInMixture
             With TempMixFluid
-                For i = 1 To .CPNumFluidsInMixture
+                For i = 0 To .CPNumFluidsInMixture - 1
                     ' Names go through RemoveFluidComma here and AddFluidComma on import. The two
                     ' must stay paired for names to round-trip through the comma-separated line.
                     PrintString = PrintString & "," & RemoveFluidComma(.CPMixture(i).Fluidname, "", True) & "," & .CPMixture(i).FluidIR & "," & .CPMixture(i).MixtureFraction
@@ -163,7 +163,7 @@ Partial Friend Class CreateMixtureForm
         GetIntegerData(LineInputString, LinePointer, sepTypeEnum.SepTypeComma, NumberFluids, books)
 
         ' Rows are written starting at 1 while components are appended to TempMixFluid. Grid row i
-        ' matches CPMixture(i) only when the mixture was empty before the import.
+        ' matches CPMixture(i - 1) only when the mixture was empty before the import.
         For i = 1 To NumberFluids
             GetStringData(LineInputString, LinePointer, 0, FluidName, books, True)
             GetIntegerData(LineInputString, LinePointer, sepTypeEnum.SepTypeComma, FluidIR, books)
@@ -175,9 +175,9 @@ Partial Friend Class CreateMixtureForm
                 GRD_Data.set_TextMatrix(i, 2, ToSTR(Fraction * 100))
                 With TempMixFluid
                     .AddMixtureItem()
-                    .CPMixture(.CPNumFluidsInMixture).FluidIR = FluidIR
-                    .CPMixture(.CPNumFluidsInMixture).Fluidname = FluidName
-                    .CPMixture(.CPNumFluidsInMixture).MixtureFraction = Fraction
+                    .CPMixture(.CPNumFluidsInMixture - 1).FluidIR = FluidIR
+                    .CPMixture(.CPNumFluidsInMixture - 1).Fluidname = FluidName
+                    .CPMixture(.CPNumFluidsInMixture - 1).MixtureFraction = Fraction
                 End With
             Else
                 ' An unknown fluid clears both the grid and the mixture and stops the import. The
@@ -274,9 +274,9 @@ Partial Friend Class CreateMixtureForm
                         'CCPMixture modification
                         DefaultFraction = 100 * CommonNumbers.CSingle(CStr(.Text), False, False) / TotalFraction
                         .Text = ToSTR(DefaultFraction)
-                        ' This assumes grid row i holds CPMixture(i). The grid cursor is saved
+                        ' This assumes grid row i holds CPMixture(i - 1). The grid cursor is saved
                         ' before the loop and restored after it.
-                        TempMixFluid.CPMixture(.Row).MixtureFraction = DefaultFraction / 100
+                        TempMixFluid.CPMixture(.Row - 1).MixtureFraction = DefaultFraction / 100
                     Else
                         Exit For
                     End If
@@ -316,7 +316,7 @@ Partial Friend Class CreateMixtureForm
                     .Text = ToSTR(DefaultFraction)
 
                     'CCPMixture modification
-                    TempMixFluid.CPMixture(.Row).MixtureFraction = DefaultFraction / 100
+                    TempMixFluid.CPMixture(.Row - 1).MixtureFraction = DefaultFraction / 100
 
                 Next i
 
@@ -363,7 +363,7 @@ Partial Friend Class CreateMixtureForm
                 .Text = PrevText
             Else
                 .Text = ToSTR(Fraction)
-                TempMixFluid.CPMixture(.Row).MixtureFraction = Fraction / 100
+                TempMixFluid.CPMixture(.Row - 1).MixtureFraction = Fraction / 100
             End If
 
             .Row = Row
@@ -461,7 +461,7 @@ Partial Friend Class CreateMixtureForm
         'TEMP FLUID FOR MIXTURE
 
 
-        TempMixFluid.CPMixture(GRD_Data.Row).MixtureFraction = FractionMass / 100
+        TempMixFluid.CPMixture(GRD_Data.Row - 1).MixtureFraction = FractionMass / 100
 
         LBL_TotalFraction.Text = ToSTR(TotalFraction)
 
@@ -569,9 +569,9 @@ Partial Friend Class CreateMixtureForm
                 .AddMixtureItem()
                 ' The IR comes from the selected list item's Tag, and the fraction is stored as a
                 ' 0–1 value, for example 25 becomes 0.25.
-                .CPMixture(.CPNumFluidsInMixture).FluidIR = SysPropGetIR(CStr(LVW_AvailableFluids.SelectedItems.Item(0).Tag)) 'NOTE THIS CAN BE INCLUDED IN FLUID FRACTION
-                .CPMixture(.CPNumFluidsInMixture).Fluidname = FluidName
-                .CPMixture(.CPNumFluidsInMixture).MixtureFraction = CommonNumbers.CSingle(CMB_Fraction.Text, False, False) / 100
+                .CPMixture(.CPNumFluidsInMixture - 1).FluidIR = SysPropGetIR(CStr(LVW_AvailableFluids.SelectedItems.Item(0).Tag)) 'NOTE THIS CAN BE INCLUDED IN FLUID FRACTION
+                .CPMixture(.CPNumFluidsInMixture - 1).Fluidname = FluidName
+                .CPMixture(.CPNumFluidsInMixture - 1).MixtureFraction = CommonNumbers.CSingle(CMB_Fraction.Text, False, False) / 100
             End With
 
 
@@ -637,8 +637,8 @@ Partial Friend Class CreateMixtureForm
 
             With TempMixFluid
                 ' The CPMixture entry is removed only when the row index lies within the component
-                ' count, which keeps row i aligned with CPMixture(i).
-                If remmix <= .CPNumFluidsInMixture Then .RemoveMixtureItem(remmix)
+                ' count, which keeps row i aligned with CPMixture(i - 1).
+                If remmix <= .CPNumFluidsInMixture Then .RemoveMixtureItem(remmix - 1)
             End With
 
             TotalFraction = UpdateTotalFraction()
@@ -709,7 +709,7 @@ Partial Friend Class CreateMixtureForm
 
             Loop Until Err.Number = 0
             'For the components in the mixture
-            For i = 1 To .CPNumFluidsInMixture
+            For i = 0 To .CPNumFluidsInMixture - 1
                 'NonMixture number is an integer from 1 to n of the number of NonMixtures in the mixture
                 'NonMixture number is the position indicator of this NonMixture in the input list of the available NonMixtures
                 'Fluid_IR is the IR of the NonMixture with POSITION NUMBER "NonMixture number" in the mixture
@@ -950,8 +950,8 @@ Partial Friend Class CreateMixtureForm
             .CPFluidIR = 0
             .CPMixtureNumber = 1
 
-            'ImixFluid is the NonMixture number of the fluid in the mixture
-            ImixFluid = 0
+            'ImixFluid is the NonMixture number of the fluid in the mixture, from 0 as CPMixture counts
+            ImixFluid = -1
             ' Starting at row 0 means the first increment writes row 1. The caller's cell is
             ' restored after the loop.
             GRD_Data.Row = 0

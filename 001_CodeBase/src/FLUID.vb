@@ -423,7 +423,7 @@ Module FLUID
         ' Components are compared by position, and fractions by exact equality. The same
         ' components in another order, or fractions that differ only by rounding, count as
         ' different.
-        For MixNum = 1 To Fluid1.CPNumFluidsInMixture
+        For MixNum = 0 To Fluid1.CPNumFluidsInMixture - 1
             If Fluid1.CPMixture(MixNum).Fluidname <> Fluid2.CPMixture(MixNum).Fluidname Then
                 IsMixtureDifferent = True
                 Exit For
@@ -489,11 +489,6 @@ Module FLUID
 
         If GeneralDebugFlag = gendebugEnum.gendebugCPLoad Then WriteDebugLineToFile("CPFluidInfoFilename = " & CPFluidInfoFilename, 0, "", 1, 0, False)
 
-        ' The fluid count is fixed here and not read from either file. The loop reads blocks for
-        ' all 826 fluids. ReDim gives indices 0 to 826, and slot 0 is never filled.
-        NumChempakFluids = 826
-        ReDim ChempakFluid(NumChempakFluids)
-
         If GeneralDebugFlag = gendebugEnum.gendebugCPLoad Then WriteDebugLineToFile("Opening CPFluidInfoFilename = " & CPFluidInfoFilename, 0, "", 1, 0, False)
         chempakfiledataFileN = FreeFile()
         ' The record length of 40 must match the byte arrays sized above (0 to 39).
@@ -503,8 +498,7 @@ Module FLUID
 
             chempakLoadMessage = "Cannot find Chempak data file " & CPFluidInfoFilename & ". Chempak fluids cannot be loaded."
             MsgBox(chempakLoadMessage, MsgBoxStyle.Exclamation, AFTAppName)
-            ' A count of 0 marks that no fluids were loaded. ChempakFluid still holds 826 empty
-            ' entries from the ReDim above.
+            ' A count of 0 marks that no fluids were loaded.
             NumChempakFluids = 0
 
         Else
@@ -513,6 +507,10 @@ Module FLUID
             chempakconstantsFileN = FreeFile()
             ' The record length of 2 matches the Short flag read from this file.
             FileOpen(chempakconstantsFileN, CPConstantsFilename, OpenMode.Random, , , 2)
+            ' The fluid count is that of the data: six 2-byte records a fluid in CP0. ReDim gives
+            ' indices 0 to the count, and slot 0 is never filled.
+            NumChempakFluids = CInt(LOF(chempakconstantsFileN) \ 12)
+            ReDim ChempakFluid(NumChempakFluids)
 
             If Err.Number > 0 Then
 
@@ -658,7 +656,7 @@ Module FLUID
                     Exit Function
                 End If
             Else
-                For CPMNum = 1 To LocalFluid.CPNumFluidsInMixture
+                For CPMNum = 0 To LocalFluid.CPNumFluidsInMixture - 1
                     If FullFluidName = LocalFluid.CPMixture(CPMNum).Fluidname Then
                         GetFluidAlias = LocalFluid.CPMixture(CPMNum).FluidNameAlias
                         Exit Function

@@ -1171,7 +1171,7 @@ Partial Module OUTPUT
                         FluidIRs.Add(.CPFluidIR)
                     End If
                 Else
-                    For J = 1 To .CPNumFluidsInMixture
+                    For J = 0 To .CPNumFluidsInMixture - 1
                         If .CPMixture(J).MixtureFraction >= 0 AndAlso Not Names.Contains(.CPMixture(J).Fluidname) Then
                             Names.Add(.CPMixture(J).Fluidname)
                             FluidIRs.Add(.CPMixture(J).FluidIR)

@@ -119,7 +119,7 @@ Partial Module OUTPUT
                                     ' The full path is used because the inner With switches to the
                                     ' component, so .Fluidname here is the component's name, not
                                     ' the mixture's.
-                                    With SystemData.ProjectFluid(F).CPMixture(J)
+                                    With SystemData.ProjectFluid(F).CPMixture(J - 1)
                                         If .FluidNameAlias <> .Fluidname Then
                                             ' MixtureFraction is stored as a fraction. For
                                             ' example, 0.25 prints as 25%, on the mass or mole

@@ -351,7 +351,7 @@ Partial Friend Class SeparatorJctForm
                 End If
             Else
                 'fitting in the pipe is a mixture of pure fluids
-                For ii = 1 To MultiFluid.CPNumFluidsInMixture
+                For ii = 0 To MultiFluid.CPNumFluidsInMixture - 1
                     ' Components with a negative mixture fraction are left out of the species
                     ' list. A fraction of exactly zero is still included.
                     If (MultiFluid.CPMixture(ii).MixtureFraction >= 0) Then

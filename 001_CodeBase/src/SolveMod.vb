@@ -441,12 +441,13 @@ Module SolveMod
 
     ''' <summary>
     ''' The working fluid, the first project fluid as the system properties chose it: the ASME steam
-    ''' tables (IAPWS-IF97); a Chempak fluid, whose licence must have been granted; or a fluid
-    ''' database fluid, a gas of its molecular weight by the chosen state model (ideal gas, constant
-    ''' Z, Redlich-Kwong or the three-parameter generalized virial form on its critical constants),
-    ''' with its viscosity and specific heat curves. A fluid without data is air (nitrogen by name).
-    ''' The specific heat and its ratio (the user's ratio when given) are those at the mean state of
-    ''' the known-pressure junctions.
+    ''' tables (IAPWS-IF97); a Chempak fluid or mixture (its components mixed by their fractions on
+    ''' the system properties' basis, as the viewer mixes them), whose licence must have been
+    ''' granted; or a fluid database fluid, a gas of its molecular weight by the chosen state model
+    ''' (ideal gas, constant Z, Redlich-Kwong or the three-parameter generalized virial form on its
+    ''' critical constants, or its density table), with its viscosity and specific heat curves. A
+    ''' fluid without data is air (nitrogen by name). The specific heat and its ratio (the user's
+    ''' ratio when given) are those at the mean state of the known-pressure junctions.
     ''' </summary>
     Private Sub SetupFluidModel()
         Dim MW, PRef, TRef, Rho, Mu As Double
@@ -469,12 +470,22 @@ Module SolveMod
         If SystemData.DatabaseSource = DatabaseSourceEnum.SteamTables Then
             FluidSource = FluidSourceEnum.Steam
             MW = 18.015268 'IAPWS-IF97: R = 0.461526 kJ/kg-K
-        ElseIf SystemData.DatabaseSource = DatabaseSourceEnum.ChempakDatabase AndAlso FluidData IsNot Nothing AndAlso FluidData.CPFluidIR > 0 Then
+        ElseIf SystemData.DatabaseSource = DatabaseSourceEnum.ChempakDatabase AndAlso FluidData IsNot Nothing AndAlso (FluidData.CPFluidIR > 0 Or FluidData.CPNumFluidsInMixture > 0) Then
             If ChempakStatus <> 1 Then Throw New ApplicationException("The model's fluid is from the Chempak fluid database, for which no valid license was found." & vbCrLf & "You will not be able to run the model until a valid license is found.")
             FluidSource = FluidSourceEnum.Chempak
             CPWCOMP.DataPath = PathObj(9).CurrentPath & "\"
             CPWCOMP.CP_Setup()
-            CPWCOMP.AFTInitialize(FluidData.CPFluidIR, FluidData.CPFluidIR >= 600 And FluidData.CPFluidIR <= 755)
+            If FluidData.CPNumFluidsInMixture > 0 Then
+                Dim ComponentIRs(FluidData.CPNumFluidsInMixture) As Integer
+                Dim Fractions(FluidData.CPNumFluidsInMixture) As Single
+                For j = 1 To FluidData.CPNumFluidsInMixture
+                    ComponentIRs(j) = FluidData.CPMixture(j - 1).FluidIR
+                    Fractions(j) = FluidData.CPMixture(j - 1).MixtureFraction
+                Next j
+                CPWCOMP.AFTInitializeMixture(FluidData.CPNumFluidsInMixture, ComponentIRs, Fractions, SystemData.FractionUnitsType)
+            Else
+                CPWCOMP.AFTInitialize(FluidData.CPFluidIR, FluidData.CPFluidIR >= 600 And FluidData.CPFluidIR <= 755)
+            End If
             MW = CPWCOMP.AFTGetPropertyResults(29)
         ElseIf FluidSource = FluidSourceEnum.Database Then
             With FluidData
@@ -559,8 +570,8 @@ Module SolveMod
     ''' of the system properties: the user's constant Z; Redlich-Kwong, the vapour root of
     ''' Z^3 - Z^2 + (A - B - B^2) Z - A B = 0 with A = 0.42748 Pr/Tr^2.5 and B = 0.08664 Pr/Tr; the
     ''' three-parameter generalized virial form Z = 1 + (B0 + w B1) Pr/Tr with B0 = 0.083 - 0.422/Tr^1.6
-    ''' and B1 = 0.139 - 0.172/Tr^4.2 (Pitzer, Abbott); 1 for the ideal gas and for a fluid without
-    ''' critical constants.
+    ''' and B1 = 0.139 - 0.172/Tr^4.2 (Pitzer, Abbott); the Z of the density its density table gives
+    ''' (TableDensity); 1 for the ideal gas and for a fluid without critical constants.
     ''' </summary>
     Private Function GasZ(ByVal P As Double, ByVal T As Double) As Double
         Dim Z, A, B, F, Tr, Pr As Double
@@ -568,6 +579,7 @@ Module SolveMod
 
         If FluidSource <> FluidSourceEnum.Database Then Return 1
         If SystemData.StateModel = StateModelEnum.StateModelZConstant And SystemData.CompressibilityFactorUser > 0 Then Return SystemData.CompressibilityFactorUser
+        If SystemData.StateModel = StateModelEnum.StateModelTable And FluidData.NumPressure_DensityCurves > 1 Then Return P * 144 / (TableDensity(P, T) * FluidRg * T)
         If FluidTc <= 0 Or FluidPc <= 0 Then Return 1
         Tr = T / FluidTc
         Pr = P / FluidPc
@@ -586,6 +598,30 @@ Module SolveMod
                 Return 1 + (0.083 - 0.422 / Tr ^ 1.6 + FluidData.AcentricFactor * (0.139 - 0.172 / Tr ^ 4.2)) * Pr / Tr
         End Select
         Return 1
+    End Function
+
+    ''' <summary>
+    ''' Density (lbm/ft3) of a fluid database gas at P (psia) and T (deg. R) from its density table:
+    ''' the densities of the curves of the two pressure points about P (the first or last two
+    ''' beyond them) at T, linear in pressure between them.
+    ''' </summary>
+    Private Function TableDensity(ByVal P As Double, ByVal T As Double) As Double
+        Dim k As Integer
+        Dim P1, P2, Rho1, Rho2 As Double
+
+        With FluidData
+            Dim TFluid As Double = ConvertTemperature(CSng(T), "deg. R", .TemperatureUnits)
+            Dim PFluid As Double = ConvertPressure(CSng(P), "psia", .Pressure_DensityUnits, -1)
+            k = 1
+            Do While k < .NumPressure_DensityCurves - 1 AndAlso .DensityTablePressurePoint(k) < PFluid
+                k += 1
+            Loop
+            P1 = .DensityTablePressurePoint(k - 1)
+            P2 = .DensityTablePressurePoint(k)
+            Rho1 = .GetDensityTableValue(k - 1, TFluid)
+            Rho2 = .GetDensityTableValue(k, TFluid)
+            Return (Rho1 + (Rho2 - Rho1) * (PFluid - P1) / (P2 - P1)) * Convert_To_lbm_ft3(.DensityTableUnits)
+        End With
     End Function
 
     ''' <summary>Density of the working fluid (lbm/ft3) at P (psia) and T (deg. R).</summary>

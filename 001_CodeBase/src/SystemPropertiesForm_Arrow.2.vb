@@ -231,7 +231,7 @@ Partial Friend Class SystemPropertiesForm_Arrow
 					' The " (mixture)" suffix is display only and is removed with
 					' RemoveEndParentheticalString when the tree is saved.
 					CNode_Parent = AddNodeToTreeView(Me.TVW_ProjectFluids, "", KeyStr, .FluidName & " (mixture)", -1, Nothing)
-					For I = 1 To LocalFluid.CPNumFluidsInMixture
+					For I = 0 To LocalFluid.CPNumFluidsInMixture - 1
 						
 						' The node shows the fraction as a percent, while the raw fraction goes in
 						' the Tag, e.g. 0.25 shows "(25%)" with Tag 0.25. SaveChempakFluid strips
@@ -333,10 +333,10 @@ Partial Friend Class SystemPropertiesForm_Arrow
 							' this guard skips any child whose slot was not created, so the list
 							' is never written past its end.
 							If CountMixFluid <= .CPNumFluidsInMixture Then
-								.CPMixture(CountMixFluid).Fluidname = RemoveEndParentheticalString(CNode_Child.Text)
-								.CPMixture(CountMixFluid).FluidNameAlias = GetAliasName(.CPMixture(CountMixFluid).Fluidname)
-								.CPMixture(CountMixFluid).FluidIR = SysPropGetIR(CNode_Child.Name)
-								.CPMixture(CountMixFluid).MixtureFraction = CSingle(CStr(CNode_Child.Tag), False, False)
+								.CPMixture(CountMixFluid - 1).Fluidname = RemoveEndParentheticalString(CNode_Child.Text)
+								.CPMixture(CountMixFluid - 1).FluidNameAlias = GetAliasName(.CPMixture(CountMixFluid - 1).Fluidname)
+								.CPMixture(CountMixFluid - 1).FluidIR = SysPropGetIR(CNode_Child.Name)
+								.CPMixture(CountMixFluid - 1).MixtureFraction = CSingle(CStr(CNode_Child.Tag), False, False)
 							End If
 							
 						Next CNode_Child

@@ -401,6 +401,84 @@ ErrorHandler:
 
     End Sub
 
+    ''' <summary>
+    ''' Sets up the mixture of NumComponents fluids, ComponentIRs(1 To NumComponents), in the fractions
+    ''' Fractions(1 To NumComponents) on the basis Basis (1 mass, 2 mole): the mixing rules give the
+    ''' mixture's constants and property tables, which the property calls then use.
+    ''' </summary>
+    Friend Sub AFTInitializeMixture(ByVal NumComponents As Integer, ByVal ComponentIRs() As Integer, ByVal Fractions() As Single, ByVal Basis As Integer)
+        'Get Number of components/convert to IMAX
+        If ITRAP = 1 Then On Error GoTo ErrorHandler
+        Dim i As Integer
+
+        'clear bulk properties
+        TMAX = 0
+        TMIN = 0
+        TC = 0
+        PMAX = 0
+        PMIN = 0
+        PC = 0
+        Quality = -1
+
+        'clear all mixture properties
+        For i = 1 To 2
+            PERTOT(i) = 0
+            For j As Integer = 1 To 10
+                PER(i, j) = 0
+            Next
+        Next
+
+
+        NumComponentsInMixture = NumComponents
+
+        For i = 1 To NumComponentsInMixture
+            IRS(i) = ComponentIRs(i)
+            ' Both rows get the same fraction. Which basis that value is on is kept in IWT.
+            PER(1, i) = Fractions(i)
+            PER(2, i) = Fractions(i)
+        Next i
+        IMAX = NumComponentsInMixture
+        'Save basis of mixture
+        IWT = Basis
+
+        Call MixCalcREAD()
+        '************************************************************************************
+        Call MixCalcMOLE()
+        '************************************************************************************
+        Call MixCalcLKCRIT()
+        '************************************************************************************
+        Call MixCalcLIMITS()
+        '************************************************************************************
+        Call MixCalcVAPPROPCALC()
+        '************************************************************************************
+        If IMXLIQ = 1 Then
+            Call MixCalcTABSETUP()
+            Call MixCalcLIQPROPCALC()
+            Call AFTSyncMixtureProperty()
+        End If
+
+        ' ZEROPOINT runs last, after every mixture step has set the module fields it reads.
+        PROPREAD(True)
+        Call ZEROPOINT()
+        Exit Sub
+
+ErrorHandler:
+        Select Case x
+
+        Case 3
+            Exit Sub
+
+        Case 4
+            Resume         'Prompt user with dialog box to re-enter data
+
+        Case 5
+            Resume Next    'Program does its own error handling and execution can
+            'be continued fromthe next statement.
+
+        End Select
+
+    End Sub
+
     Friend Function AFTGetPropertyResults(ByVal propertyType As Integer, Optional ByVal Phase As Integer = 0, Optional ByVal IsLDB As Boolean = False) As Single
         ' -999 is returned for any property code not listed below and for any Phase that an inner
         ' Select does not match.

@@ -46,6 +46,91 @@ Public Class FluidTests
         Assert.InRange(PipeResults(1).Mdot, HandSteamFlow * 0.995, HandSteamFlow * 1.005)
     End Sub
 
+    ' A gas of molecular weight 28.9647 (R = 53.353) whose density table gives 0.0850 lbm/ft3 at
+    ' 14.7 psia and 0.1200 at 20 psia at 68 deg. F (each a straight line in deg. F), the Table state
+    ' model picked in System Properties, from 20 to 14.7 psia through 50 ft of 0.1 ft pipe. Hand: at
+    ' Pm = 17.35 psia rho = 0.0850 + 0.0350 x 2.65/5.3 = 0.1025 lbm/ft3, Z R T = Pm/rho = 24375
+    ' ft-lbf/lbm; mu 1.2185E-5 lbm/ft-s (air's, the fluid has no viscosity curve), Re 200540, f
+    ' 0.01563: mdot = 0.19192 lbm/s (as an ideal gas 0.17729).
+    <Fact>
+    Public Sub DensityTableStateModelIsSolvedWithItsTable()
+        BuildTwoPressureModel(20, 68, 50, 0.1)
+        With SystemData.ProjectFluid(1)
+            .FluidName = "Table gas"
+            .MolecularWeight = 28.9647!
+            .TemperatureUnits = "deg. F"
+            .ReDimDensityArrays(2, 2)
+            .PropertyUnits(fluidPropertyTypeEnum.fluidPropertyDensityTable) = "lbm/ft3"
+            .CurveFitType(fluidPropertyTypeEnum.fluidPropertyDensityTable) = curvefittypeEnums.curvefittypePolynomial
+            .Pressure_DensityUnits = "psia"
+            .DensityTablePressurePoint(0) = 14.7
+            .DensityTablePressurePoint(1) = 20
+            For Each Curve As Single() In {New Single() {0, 0.0850, -0.000161}, New Single() {1, 0.12, -0.000227}}
+                .CurveFitConstant(fluidPropertyTypeEnum.fluidPropertyDensityTable, 0, CInt(Curve(0))) = Curve(1) - 68 * Curve(2)
+                .CurveFitConstant(fluidPropertyTypeEnum.fluidPropertyDensityTable, 1, CInt(Curve(0))) = Curve(2)
+            Next Curve
+        End With
+
+        ' Analysis, System Properties: the Table state model, OK.
+        Dialogs.Answer(Of SystemPropertiesForm_Arrow)(
+            Sub(frm)
+                frm.CMB_EquationOfState.SelectedIndex = frm.CMB_EquationOfState.AFTListGetIndex(StateModelEnum.StateModelTable)
+                frm.BTN_OK.PerformClick()
+            End Sub)
+        FORMMDI.MNU_AnalysisFluid()
+        Assert.Equal(StateModelEnum.StateModelTable, SystemData.StateModel)
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(PipeResults(1).Mdot, 0.19192 * 0.999, 0.19192 * 1.001)
+    End Sub
+
+    ' A Chempak mixture of 70 % nitrogen and 30 % methane by mass made in Create Mixture, behind the
+    ' Chempak licence check (the licence stand-ins refuse it, and the test grants the licence), from
+    ' 20 to 14.7 psia at 68 deg. F through 50 ft of 0.1 ft pipe. Hand: mole fractions 0.5720 and
+    ' 0.4280, M = 22.890, R = 67.513 ft-lbf/lbm-R; mu by Wilke's rule from 17.56 and 11.07 micro-Pa-s
+    ' = 14.98 micro-Pa-s = 1.0064E-5 lbm/ft-s; Re 200870, f 0.01562; as an ideal gas mdot = 0.15877
+    ' lbm/s (Z of about 0.999 at 17.35 psia adds 0.05 %). Solved as air it is 0.1773.
+    <Fact>
+    Public Sub ChempakMixtureIsSolvedMixedByItsFractions()
+        BuildTwoPressureModel(20, 68, 50, 0.1)
+
+        ' Analysis, System Properties: Chempak, mass fractions, Create Mixture, OK.
+        Dialogs.Answer(Of SystemPropertiesForm_Arrow)(
+            Sub(frm)
+                frm.OPT_Database_Chempak.Checked = True
+                ChempakStatus = 1
+                frm.BTN_CreateMixture.Enabled = True
+                frm.OPT_MixtureFraction_Mass.Checked = True
+                Dialogs.Answer(Of CreateMixtureForm)(
+                    Sub(mf)
+                        mf.TXT_NewMixtureName.Text = "Gas"
+                        Try
+                            For Each Part As String() In {New String() {"nitrogen", "70"}, New String() {"methane", "30"}}
+                                For Each Item As ListViewItem In mf.LVW_AvailableFluids.Items
+                                    Item.Selected = (Item.Text = Part(0))
+                                Next Item
+                                mf.CMB_Fraction.Text = Part(1)
+                                mf.BTN_AddtoMixture.PerformClick()
+                            Next Part
+                            mf.BTN_OK.PerformClick()
+                        Finally
+                            mf.Close()
+                        End Try
+                    End Sub)
+                frm.BTN_CreateMixture.PerformClick()
+                frm.BTN_OK.PerformClick()
+            End Sub)
+        FORMMDI.MNU_AnalysisFluid()
+        Assert.Equal(2, SystemData.ProjectFluid(1).CPNumFluidsInMixture)
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(PipeResults(1).Mdot, 0.1588 * 0.997, 0.1588 * 1.003)
+    End Sub
+
     ' The steam tables against the verification values of the IAPWS-IF97 release (IAPWS R7-97(2012),
     ' tables 5, 33 and 42) in the regions a superheated steam run does not reach: the liquid
     ' (region 1), the near-critical region given by temperature and density (region 3) and the hot
