@@ -128,8 +128,8 @@ Partial Friend Class CostApplyMgrForm
             Else
                 .TextMatrix(Row, grdcolCatItemDesc) = Label
             End If
-            CommonControls.SetGridCellDataInteger(GRD_CostApply, Row, grdcolCatItemDesc, celltypeEnum.celltypeNone)
-            CommonControls.SetGridCellDataInteger(GRD_CostApply, Row, grdcolCatItemValue, celltypeEnum.celltypeNone)
+            CommonControls.SetGridCellDataInteger(GRD_CostApply, celltypeEnum.celltypeNone, Row, grdcolCatItemDesc)
+            CommonControls.SetGridCellDataInteger(GRD_CostApply, celltypeEnum.celltypeNone, Row, grdcolCatItemValue)
         End With
         Return Row
     End Function
@@ -163,7 +163,7 @@ Partial Friend Class CostApplyMgrForm
         Else
             GRD_CostApply.TextMatrix(Row, grdcolCatItemValue) = JctObj(ObjIndex).CostMultUnits
         End If
-        CommonControls.SetGridCellDataInteger(GRD_CostApply, Row, grdcolCatItemValue, celltypeEnum.celltypeDropDown)
+        CommonControls.SetGridCellDataInteger(GRD_CostApply, celltypeEnum.celltypeDropDown, Row, grdcolCatItemValue)
         For CostType = optobjCostTypeEnum.optobjCostTypeMaterial To optobjCostTypeEnum.optobjCostTypeMaxMonetary
             Row = AddCostApplyRow(PipeOrJctType, ObjIndex, catEnum.catMultipliers, ToSTR(CInt(CostType)), GetItemText(catEnum.catMultipliers, ToSTR(CInt(CostType))), 3)
             If PipeOrJctType = 0 Then
@@ -171,7 +171,7 @@ Partial Friend Class CostApplyMgrForm
             Else
                 GRD_CostApply.TextMatrix(Row, grdcolCatItemValue) = ToSTR(JctObj(ObjIndex).GetCostMult(CostType))
             End If
-            CommonControls.SetGridCellDataInteger(GRD_CostApply, Row, grdcolCatItemValue, celltypeEnum.celltypeMult)
+            CommonControls.SetGridCellDataInteger(GRD_CostApply, celltypeEnum.celltypeMult, Row, grdcolCatItemValue)
         Next CostType
 
         'MAXIMUM COST GROUPS
@@ -180,7 +180,7 @@ Partial Friend Class CostApplyMgrForm
             For CostType = optobjCostTypeEnum.optobjCostTypeMaterial To optobjCostTypeEnum.optobjCostTypeMaxMonetary
                 Row = AddCostApplyRow(PipeOrJctType, ObjIndex, catEnum.catMaxCostGroups, ToSTR(CInt(CostType)), GetItemText(catEnum.catMaxCostGroups, ToSTR(CInt(CostType))), 3)
                 GRD_CostApply.TextMatrix(Row, grdcolCatItemValue) = JctObj(ObjIndex).GetMaxCostGroup(CostType)
-                CommonControls.SetGridCellDataInteger(GRD_CostApply, Row, grdcolCatItemValue, celltypeEnum.celltypeDropDown)
+                CommonControls.SetGridCellDataInteger(GRD_CostApply, celltypeEnum.celltypeDropDown, Row, grdcolCatItemValue)
             Next CostType
         End If
 
@@ -192,21 +192,21 @@ Partial Friend Class CostApplyMgrForm
         Else
             GRD_CostApply.TextMatrix(Row, grdcolCatItemValue) = JctObj(ObjIndex).ServiceUnits
         End If
-        CommonControls.SetGridCellDataInteger(GRD_CostApply, Row, grdcolCatItemValue, celltypeEnum.celltypeDropDown)
+        CommonControls.SetGridCellDataInteger(GRD_CostApply, celltypeEnum.celltypeDropDown, Row, grdcolCatItemValue)
         Row = AddCostApplyRow(PipeOrJctType, ObjIndex, catEnum.catService, StartFlag, GetItemText(catEnum.catService, StartFlag), 3)
         If PipeOrJctType = 0 Then
             GRD_CostApply.TextMatrix(Row, grdcolCatItemValue) = ServiceTimeText(PipeObj(ObjIndex).ServiceStart)
         Else
             GRD_CostApply.TextMatrix(Row, grdcolCatItemValue) = ServiceTimeText(JctObj(ObjIndex).ServiceStart)
         End If
-        CommonControls.SetGridCellDataInteger(GRD_CostApply, Row, grdcolCatItemValue, celltypeEnum.celltypeStartStop)
+        CommonControls.SetGridCellDataInteger(GRD_CostApply, celltypeEnum.celltypeStartStop, Row, grdcolCatItemValue)
         Row = AddCostApplyRow(PipeOrJctType, ObjIndex, catEnum.catService, EndFlag, GetItemText(catEnum.catService, EndFlag), 3)
         If PipeOrJctType = 0 Then
             GRD_CostApply.TextMatrix(Row, grdcolCatItemValue) = ServiceTimeText(PipeObj(ObjIndex).ServiceEnd)
         Else
             GRD_CostApply.TextMatrix(Row, grdcolCatItemValue) = ServiceTimeText(JctObj(ObjIndex).ServiceEnd)
         End If
-        CommonControls.SetGridCellDataInteger(GRD_CostApply, Row, grdcolCatItemValue, celltypeEnum.celltypeStartStop)
+        CommonControls.SetGridCellDataInteger(GRD_CostApply, celltypeEnum.celltypeStartStop, Row, grdcolCatItemValue)
     End Sub
 
     ''' <summary>
@@ -259,10 +259,10 @@ Partial Friend Class CostApplyMgrForm
         With GRD_CostApply
             If Checked Then
                 .Cell(CellPropertySettings.flexcpChecked, Row, grdcolDBAllSelect) = CellCheckedSettings.flexChecked
-                CommonControls.SetGridCellDataInteger(GRD_CostApply, Row, grdcolDBAllSelect, TrueType)
+                CommonControls.SetGridCellDataInteger(GRD_CostApply, TrueType, Row, grdcolDBAllSelect)
             Else
                 .Cell(CellPropertySettings.flexcpChecked, Row, grdcolDBAllSelect) = CellCheckedSettings.flexUnchecked
-                CommonControls.SetGridCellDataInteger(GRD_CostApply, Row, grdcolDBAllSelect, FalseType)
+                CommonControls.SetGridCellDataInteger(GRD_CostApply, FalseType, Row, grdcolDBAllSelect)
             End If
         End With
     End Sub
