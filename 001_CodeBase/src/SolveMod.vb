@@ -332,12 +332,19 @@ Module SolveMod
         Dim GetGradient As Boolean
         Dim CallGA As Integer
         Dim UseGA As Boolean
+        Dim Violation As Single
 
         Call SolveNetwork(ShowProgress)
         If SolverError <> SolverErrorEnum.NO_ERRORS Then Exit Sub
         Call StoreResults()
         Call InitializeDOT()
         If GetNumDesignVariables() = 0 Then Exit Sub
+        ' The starting design's objective and feasibility, for the cost report.
+        If OptimizationUse = OptimizationUseEnum.OptimizationUseOptimize Then
+            Call UpdateConstraintValues()
+            CalcAllCosts(OptimizationData.NumObjectiveCostTypes, OptimizationData.ObjectiveCostType, InitialObjectiveValue, False, False)
+            InitialObjectiveFeasible = Not ConstraintViolated(Violation)
+        End If
 
         Info = 0
         Do
