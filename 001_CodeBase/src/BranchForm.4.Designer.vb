@@ -1916,7 +1916,6 @@ Partial Class BranchForm
         Me.LST_DesignAlerts.Name = "LST_DesignAlerts"
         Me.LST_DesignAlerts.RightToLeft = System.Windows.Forms.RightToLeft.No
         Me.LST_DesignAlerts.SelectedIndexLast = 0
-        Me.LST_DesignAlerts.SelectionMode = System.Windows.Forms.SelectionMode.None
         Me.LST_DesignAlerts.Size = New System.Drawing.Size(448, 154)
         Me.LST_DesignAlerts.TabIndex = 174
         '
