@@ -43,6 +43,37 @@ Public Class AnalysisSetupTests
         Assert.Contains("Junction J2", Objects)
     End Sub
 
+    ' J1's material cost of 100 dollars an item (the item a cost database would give it) with its
+    ' material multiplier set to 200 percent in the Cost Application Manager: 2 x 100 = 200 dollars.
+    <Fact>
+    Public Sub CostMultiplierAppliedInTheManagerReachesTheCostReport()
+        BuildTwoPressureModel()
+        FORMMDI.MNU_Analysis_CostCalc(optlevelEnum.optlevelCostReportOnly)
+        CostSettings.CostLevel = 2
+        CostSettings.CostDataType = optobjCategoryEnum.optobjCatMonetary
+        CostSettings.NumCostTypes = 1
+        CostSettings.CostType(1) = optobjCostTypeEnum.optobjCostTypeMaterial
+        SetCostReportDefault(OutputData, -1, 0)
+        SetOutputCostUnits(-1, 0)
+        Dim J As Integer = JctIndexFromTag(1)
+        JctObj(J).JPresKnown.OptimizeFlag = optlevelEnum.optlevelCostReportOnly
+        JctObj(J).AddCost(New CCostItem With {.CostType = optobjCostTypeEnum.optobjCostTypeMaterial, .CostPer = Optimization.costperEnum.costperItem, .CostValue = 100})
+        Dialogs.Answer(Of CostApplyMgrForm)(
+            Sub(frm)
+                Dim Grid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic = frm.GRD_CostApply
+                ' The row of J1's material multiplier, by its row ID (junction type 4, index, multiplier, cost type 1).
+                Dim Row As Integer = Enumerable.Range(1, Grid.Rows - 1).FirstOrDefault(Function(r) CStr(Grid.RowData(r)) = "JT4-" & J & "-M-1")
+                Grid.StartEditing(Row, 2)
+                Grid.EditText = "200"
+                GetType(C1.Win.C1FlexGrid.C1FlexGridBase).GetMethod("FinishEdit", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Grid, {True})
+                frm.BTN_OK.PerformClick()
+            End Sub)
+        FORMMDI.MNU_ViewCostAppManager()
+        FORMMDI.MNU_AnalysisRun()
+        Assert.Empty(Dialogs.Messages)
+        Assert.Equal("Total of All Model Costs = 200  U.S. Dollars", FORMOutput.LST_GeneralOutput.Items.Cast(Of Object).Last().ToString())
+    End Sub
+
     ' Air at 68 deg. F from J1 through pipe 1 (800 ft), a branch J2 and pipe 2 (384 ft) into J3,
     ' both pipes 0.05 ft across. Goal seek with the pressures of J1 and J3 as variables: pipe 1
     ' carries 5E-4 lbm/sec and pipe 2's inlet static pressure is 14.9 psia. The laminar isothermal
@@ -132,6 +163,60 @@ Public Class AnalysisSetupTests
         Dim Marked As Integer() = Enumerable.Range(1, Grid.Cols - 1).Where(Function(c) CType(Grid.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpBackColor, 1, c), Drawing.Color) = OutputData.DesignAlertBackColor).ToArray()
         Assert.Equal({"Vel. In" & vbCrLf & "(feet/sec)", "Vel. Out" & vbCrLf & "(feet/sec)"}, Marked.Select(Function(c) Grid.TextMatrix(0, c)))
         Assert.InRange(CDbl(Grid.TextMatrix(1, Marked(0))), 2.9, 3.0)
+        Assert.Empty(Dialogs.Messages)
+    End Sub
+
+    ' A branch J3 between the two-pressure model's junctions, joined by two laminar pipes like
+    ' pipe 1 but 500 ft long: equal flows give P3^2 = (14.8^2 + 14.7^2) / 2, P3 = 14.750 psia. An
+    ' alert of at most 14.7 psia static pressure made and checked from the branch window marks
+    ' J3's inlet static pressure after a run.
+    <Fact>
+    Public Sub DesignAlertMadeFromTheBranchWindowMarksTheBranch()
+        BuildTwoPressureModel()
+        Dim Api As New AFTAPI.AFTAPIService
+        Assert.Equal("", Api.AFTAPIAddJctByCoords(JunctionTypeEnum.BRANCH, 3, 250, 300))
+        Assert.Equal("", Api.AFTAPIAddPipe(2, 1, 3))
+        Assert.Equal("", Api.AFTAPIAddPipe(3, 3, 2))
+        AutoConnectAll(False)
+        For p As Integer = 2 To 3
+            With PipeObj(p)
+                .LengthUnits = "feet"
+                .AddLengthSegment(500)
+                .IDUnits = "feet"
+                .ID = 0.05
+                .IsPipeDefined(True)
+            End With
+        Next
+        Dim J As Integer = JctIndexFromTag(3)
+        JctObj(J).IsJctDefined(False, False)
+        SetModelStatus(False, True, False)
+        Dialogs.Answer(Of BranchForm)(
+            Sub(f)
+                f.TAB_Specs.SelectedTab = f.TAB_DesignAlerts
+                ' The window is closed also when the button fails, so that the run shows what it left.
+                Try
+                    f.BTN_DAManager.PerformClick()
+                    f.LST_DesignAlerts.SetItemChecked(0, True)
+                Finally
+                    f.BTN_OK.PerformClick()
+                End Try
+            End Sub)
+        ' What the manager's Update stores: a junction alert set, the inlet static pressure (1) at most 14.7 psia.
+        Dialogs.Answer(Of DesignAlertMgrFrm)(
+            Sub(f)
+                Dim SetIndex As Integer = DesignAlertMgr.CreateNewDASet("Max pressure", COMPDATA.objtypesEnum.objtypeJct, CDesignAlertSet.actiontypeEnum.actiontypeAny_OR)
+                DesignAlertMgr.DesignAlertSet(SetIndex).AddDAParameter(1, MaxMinEnum.MaxFlag, 14.7!, "psia")
+                f.BTN_OK.PerformClick()
+            End Sub)
+        FORMWorkspace.WorkspaceJctIndex = J
+        OpenSpecWindow()
+        FORMMDI.MNU_AnalysisRun()
+        Assert.True(FORMOutput.DesignAlertsExist)
+        Dim Grid As RENVEVIAGrid = FORMOutput.GRDLST_JunctionOutput(0)
+        Dim Row As Integer = Enumerable.Range(1, Grid.Rows - 1).First(Function(r) CInt(Grid.RowData(r)) = J)
+        Dim Marked As Integer() = Enumerable.Range(1, Grid.Cols - 1).Where(Function(c) CType(Grid.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpBackColor, Row, c), Drawing.Color) = OutputData.DesignAlertBackColor).ToArray()
+        Assert.Equal({"P Static In" & vbCrLf & "(psia)"}, Marked.Select(Function(c) Grid.TextMatrix(0, c)))
+        Assert.InRange(CDbl(Grid.TextMatrix(Row, Marked(0))), 14.749, 14.751)
         Assert.Empty(Dialogs.Messages)
     End Sub
 

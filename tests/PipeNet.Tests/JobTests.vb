@@ -101,6 +101,49 @@ Public Class JobTests
         Assert.InRange(CDbl(Sized.TextMatrix(1, Col)), 0.594, 0.606)
     End Sub
 
+    ' The sizing run of SizingRunFindsTheDiameterThatCarriesTheHandFlow with its cost report: the
+    ' starting design, 0.1 ft across, carries more than the hand flow and holds pi/4 x 0.1^2 x 1000
+    ' = 7.854 ft3.
+    <Fact>
+    Public Sub SizingReportGivesTheStartingDesignsObjective()
+        BuildTwoPressureModel()
+        PipeObj(1).ID = 0.1
+        FORMMDI.APS_ANS_SizingMode = aps_ans_sizingmodeEnum.aps_ans_sizingmodeNetwork
+        With OptimizationData
+            .OptimizeLevel = OptimizeLevelEnum.optlevIterate
+            .ObjectiveCategory = optobjCategoryEnum.optobjCatEngineering
+            .NumObjectiveCostTypes = 1
+            ReDim .ObjectiveCostType(1)
+            .ObjectiveCostType(1) = optobjCostTypeEnum.optobjCostTypeFlowVolume
+        End With
+        CostSettings.CostLevel = 2
+        CostSettings.CostDataType = optobjCategoryEnum.optobjCatEngineering
+        CostSettings.NumCostTypes = 1
+        CostSettings.CostType(1) = optobjCostTypeEnum.optobjCostTypeFlowVolume
+        SetCostReportDefault(OutputData, -1, 0)
+        SetOutputCostUnits(-1, 0)
+        ReDim PipeSizeRange(1)
+        NumberOfProjectPipeSizeRanges = 1
+        With PipeSizeRange(1)
+            .Name = "Range"
+            .DiameterVariation = 1
+            .NumDiscreteSizes = 2
+            ReDim .DiscreteSizeList(2)
+            .DiscreteSizeList(1).TrueDiameter = 0.02
+            .DiscreteSizeList(2).TrueDiameter = 0.2
+        End With
+        PipeConstraints.ConstraintSet(PipeConstraints.CreateConstraintSet("Flow")).AddConstraintParam(CConstraintManager.pipeconstEnums.CNPIPE_MIN_MFLOW, "", CSng(HandMassFlow), "lbm/sec")
+        PipeObj(1).OptimizeFlag = optlevelEnum.optlevelDiscrete
+        PipeObj(1).PipeSizeRangeName = "Range"
+        PipeObj(1).AddConstraint("Flow")
+        SetOptControlStatus()
+        FORMMDI.MNU_AnalysisRun()
+        Assert.Empty(Dialogs.Messages)
+        Dim Lines As List(Of String) = FORMOutput.LST_GeneralOutput.Items.Cast(Of Object).Select(Function(o) o.ToString()).ToList()
+        Assert.Contains("Initial design was feasible.", Lines)
+        Assert.Contains("Total Cost Of Items In Sizing (Initial Design) = 7.854  feet3", Lines)
+    End Sub
+
     <Fact>
     Public Sub DiscreteSizingRunStepsUpToTheCandidateThatCarriesTheFlow()
         BuildTwoPressureModel()
