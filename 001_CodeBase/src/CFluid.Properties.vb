@@ -167,11 +167,13 @@ Partial Public Class CFluid
   End Property
 
   ''' <summary>
-  ''' A property is shown when the fluid gives it (its units are set).
+  ''' A property is shown when the fluid gives it (its units are set). A new fluid, whose units
+  ''' were never set, shows every property; the fluid editor gives them the preferred units.
   ''' </summary>
   Public ReadOnly Property PhysicalPropertyIsDisplayed(ByVal PropertyType As Integer) As Boolean
     Get
       If PropertyType < 0 Or PropertyType >= NumFluidProperties Then Return False
+      If mvarPropertyUnits(PropertyType) Is Nothing Then Return True
       Return UnitsExist(PropertyUnits(PropertyType))
     End Get
   End Property

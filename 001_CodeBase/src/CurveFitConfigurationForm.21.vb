@@ -407,8 +407,10 @@ Partial Friend Class CurveFitConfigurationForm
     ' Independent variable of a fluid's property tables (FluidIndVarText type 0).
     Private Const FluidIndVarTemperature As Integer = 0
 
+    ' A new fluid's independent variable (ShowFluidPropertyData) is temperature, the only type
+    ' LoadFluidPropertyIndependentTypes offers and the one of the fluid database's fluids.
     Private Enum independentTypeEnum As Integer
-        None = -1
+        None = FluidIndVarTemperature
         Temperature = FluidIndVarTemperature
     End Enum
 
