@@ -378,6 +378,9 @@ ErrHandler:
 
         With CustomFluidObj(NumCustomFluids)
             .CopyMeFrom(FluidObj)
+            ' As ReadFluidNames, the entry keeps the fluid's type (CopyMeFrom copies the name
+            ' only); the fluid lists take their fluids by type.
+            .FluidType = FluidObj.FluidType
             .DBSourceNum = CustomFluidDBIndex
         End With
         ' The caller's object also gets the source index. It is 0 when the file is not registered.

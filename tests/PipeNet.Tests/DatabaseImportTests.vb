@@ -76,21 +76,48 @@ Public Class DatabaseImportTests
         Assert.Equal("19.6 psia", Filled)
     End Sub
 
-    ' Database, Fluid, Add New Fluid opens the fluid editor for the new entry.
+    ' Database, Fluid, Add New Fluid: argon typed as a user would (viscosity in lbm/hr-ft by
+    ' Sutherland's law and cp 0.12428 Btu/lbm-R at 0, 300 and 600 deg. F, molecular weight 39.948),
+    ' fitted and OK'd, is listed with the fluid database's fluids in System Properties.
     <Fact>
-    Public Sub AddNewFluidOpensTheFluidEditor()
-        Dim Caption As String = Nothing
+    Public Sub AddedFluidIsListedInSystemProperties()
         Dialogs.Answer(Of FluidEditListForm)(Sub(f)
                                                  f.BTN_AddFluid.PerformClick()
                                                  f.BTN_Close.PerformClick()
                                              End Sub)
-        Dialogs.Answer(Of CurveFitConfigurationForm)(Sub(f)
-                                                         Caption = f.Text
-                                                         f.BTN_Cancel.PerformClick()
-                                                     End Sub)
+        Dialogs.Answer(Of CurveFitConfigurationForm)(
+            Sub(f)
+                f.TXT_Name.Text = "Argon"
+                f.TXT_MinTemp.Text = "0"
+                f.TXT_MaxTemp.Text = "600"
+                f.TXT_RefTemp.Text = "77"
+                f.TXT_RefEnthalpy.Text = "0"
+                ' Data rows start at 3; columns 1, 3 and 4 are temperature, viscosity and cp.
+                For Each Cell As Object() In {New Object() {f.GRD_FluidConstants, 1, 1, "39.948"},
+                                              New Object() {f.GRD_Data, 3, 1, "0"}, New Object() {f.GRD_Data, 3, 3, "0.04856"}, New Object() {f.GRD_Data, 3, 4, "0.12428"},
+                                              New Object() {f.GRD_Data, 4, 1, "300"}, New Object() {f.GRD_Data, 4, 3, "0.07279"}, New Object() {f.GRD_Data, 4, 4, "0.12428"},
+                                              New Object() {f.GRD_Data, 5, 1, "600"}, New Object() {f.GRD_Data, 5, 3, "0.09264"}, New Object() {f.GRD_Data, 5, 4, "0.12428"}}
+                    Cell(0).StartEditing(CInt(Cell(1)), CInt(Cell(2)))
+                    Cell(0).EditText = Cell(3)
+                    Cell(0).FinishEditing(True)
+                Next
+                f.BTN_PerformCurveFit.PerformClick()
+                f.BTN_OK.PerformClick()
+                ' An OK that refuses leaves the editor open.
+                If f.Visible Then f.BTN_Cancel.PerformClick()
+            End Sub)
         FORMMDI.MNU_DatabaseFluid()
         Assert.Empty(Dialogs.Messages)
-        Assert.Equal("Add New Fluid", Caption)
+        Dim Listed As New List(Of String)
+        Dialogs.Answer(Of SystemPropertiesForm_Arrow)(Sub(f)
+                                                          f.OPT_Database_RENVEVIAStandard.Checked = True
+                                                          For Each Item As ListViewItem In f.LVW_AvailableFluids.Items
+                                                              Listed.Add(Item.Text)
+                                                          Next
+                                                          f.BTN_Cancel.PerformClick()
+                                                      End Sub)
+        FORMMDI.MNU_AnalysisFluid()
+        Assert.Equal({"Air", "Argon", "Methane", "Nitrogen"}, Listed)
     End Sub
 
     <Fact>
