@@ -378,8 +378,8 @@ ErrHandler:
 
         With CustomFluidObj(NumCustomFluids)
             .CopyMeFrom(FluidObj)
-            ' As ReadFluidNames, the entry keeps the fluid's type (CopyMeFrom copies the name
-            ' only); the fluid lists take their fluids by type.
+            ' As ReadFluidNames, the entry keeps the fluid's type (CopyMeFrom copies name, source
+            ' and edit flag only); the fluid lists take their fluids by type.
             .FluidType = FluidObj.FluidType
             .DBSourceNum = CustomFluidDBIndex
         End With
