@@ -241,8 +241,20 @@ Module SolveMod
             If Not BuildNetwork(Msg) Then
                 SolverError = SolverErrorEnum.NETWORK_ERROR
             Else
-                If IsDesignSearchRun(RunType) Then
-                    Call SortOutputByTag()
+                Call SortOutputByTag()
+                ' Costs are calculated: the cost database items are attached to each pipe (through
+                ' its unique pipe: material, size and type) and junction before the sizing's
+                ' objective and the cost report take them; Cancel on the missing-cost list stops.
+                If IsAutomatedSizingUsedAny() Or FORMMDI.costcalcMode <> costcalcmodeEnum.costcalcDoNotCalc Then
+                    COMPDATA.UniquePipeSet = New CUniquePipeManager
+                    For p As Integer = 1 To MaxPipeIndex
+                        PipeObj(p).UniquePipeIndex = COMPDATA.UniquePipeSet.AddPipe(PipeObj(p).Material, PipeObj(p).Size, PipeObj(p).MaterialType, PipeObj(p).Number, p)
+                    Next p
+                    Call SetPipeCosts()
+                    If SetAndCheckJctCosts(JctOutputOrder, RunType <> runsolverEnum.runsolverBatch) = -31 Then SolverError = SolverErrorEnum.CANCEL_SOLVER
+                End If
+                If SolverError <> SolverErrorEnum.NO_ERRORS Then
+                ElseIf IsDesignSearchRun(RunType) Then
                     If OptimizationUse = OptimizationUseEnum.OptimizationUseGSC AndAlso Not GSCManager.SetupSolver(Msg) Then
                         SolverError = SolverErrorEnum.OPTIMIZATION_SETUP_ERROR
                     ElseIf OptimizationUse = OptimizationUseEnum.OptimizationUseOptimize AndAlso CheckModelSetup(PipeOutputOrder, JctOutputOrder, RunType <> runsolverEnum.runsolverBatch) > 0 Then
