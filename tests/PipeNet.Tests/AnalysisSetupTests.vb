@@ -43,35 +43,64 @@ Public Class AnalysisSetupTests
         Assert.Contains("Junction J2", Objects)
     End Sub
 
-    ' J1's material cost of 100 dollars an item (the item a cost database would give it) with its
-    ' material multiplier set to 200 percent in the Cost Application Manager: 2 x 100 = 200 dollars.
+    ' A cost database connected in the Database Manager gives pipe 1 (first material, size and type,
+    ' 1000 ft) a material cost of 3 dollars a foot and J1 (saved as component "Supply") 100
+    ' dollars an item; the Cost Application Manager sets their material multipliers to 50 and 200
+    ' percent: 0.5 x 3 x 1000 + 2 x 100 = 1700 dollars.
     <Fact>
     Public Sub CostMultiplierAppliedInTheManagerReachesTheCostReport()
         BuildTwoPressureModel()
+        Dim J As Integer = JctIndexFromTag(1)
+        SelectObjectGraphics(J)
+        Dialogs.Answer(Of DataAddForm)(Sub(f)
+                                           f.TXT_Name.Text = "Supply"
+                                           f.BTN_OK.PerformClick()
+                                       End Sub)
+        FORMMDI.MNU_DatabaseAdd()
+        With PipeMaterialList(1)
+            PipeObj(1).Material = .Name
+            PipeObj(1).Size = .PipeSize(1).Name
+            PipeObj(1).MaterialType = .PipeSize(1).PipeType(1).Name
+        End With
+        ' The file as the cost database window saves it (RefersToName's commas as character 21).
+        Dim CostFile As String = TempFile("Costs.dat")
+        IO.File.WriteAllLines(CostFile, {"My Costs", "", "[GENERAL]", "DatabaseType=2", "MonetaryUnits=U.S. Dollars", "[PIPE COST DATA]",
+            "COSTGROUP=2,0," & String.Join(ChrW(21), PipeObj(1).Material, PipeObj(1).Size, PipeObj(1).MaterialType),
+            "COSTITEM=10010310,0,3,-9999,-9999,1,0,Pipe,None,None,None,None,feet,None,None,None",
+            "[COMPONENT COST DATA]", "COSTGROUP=1,4," & JunctionTypeText(4) & ChrW(21) & "Supply",
+            "COSTITEM=10010110,0,100,-9999,-9999,0,1,Supply,None,None,None,None,None,None,None,None"})
+        Dialogs.Answer(Of DatabaseManagerForm)(
+            Sub(frm)
+                frm.GetType().GetMethod("SetNewConnectedDB", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm, {"0,My Costs,2,2," & COMPDATA.DatabaseObj(2).Description, CostFile})
+                frm.BTN_Close.PerformClick()
+            End Sub)
+        FORMMDI.MNU_DatabaseManager()
         FORMMDI.MNU_Analysis_CostCalc(optlevelEnum.optlevelCostReportOnly)
+        Dialogs.Answer(Of OptimizationControlForm)(Sub(frm) frm.BTN_OK.PerformClick())
+        FORMMDI.MNU_AnalysisOptimization()
         CostSettings.CostLevel = 2
         CostSettings.CostDataType = optobjCategoryEnum.optobjCatMonetary
         CostSettings.NumCostTypes = 1
         CostSettings.CostType(1) = optobjCostTypeEnum.optobjCostTypeMaterial
         SetCostReportDefault(OutputData, -1, 0)
         SetOutputCostUnits(-1, 0)
-        Dim J As Integer = JctIndexFromTag(1)
+        PipeObj(1).OptimizeFlag = optlevelEnum.optlevelCostReportOnly
         JctObj(J).JPresKnown.OptimizeFlag = optlevelEnum.optlevelCostReportOnly
-        JctObj(J).AddCost(New CCostItem With {.CostType = optobjCostTypeEnum.optobjCostTypeMaterial, .CostPer = Optimization.costperEnum.costperItem, .CostValue = 100})
         Dialogs.Answer(Of CostApplyMgrForm)(
             Sub(frm)
                 Dim Grid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic = frm.GRD_CostApply
-                ' The row of J1's material multiplier, by its row ID (junction type 4, index, multiplier, cost type 1).
-                Dim Row As Integer = Enumerable.Range(1, Grid.Rows - 1).FirstOrDefault(Function(r) CStr(Grid.RowData(r)) = "JT4-" & J & "-M-1")
-                Grid.StartEditing(Row, 2)
-                Grid.EditText = "200"
-                GetType(C1.Win.C1FlexGrid.C1FlexGridBase).GetMethod("FinishEdit", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Grid, {True})
+                ' The rows of the material multipliers, by their row IDs (pipe or junction type 4, index, multiplier, cost type 1).
+                For Each Mult As String() In {New String() {"P-1-M-1", "50"}, New String() {"JT4-" & J & "-M-1", "200"}}
+                    Grid.StartEditing(Enumerable.Range(1, Grid.Rows - 1).FirstOrDefault(Function(r) CStr(Grid.RowData(r)) = Mult(0)), 2)
+                    Grid.EditText = Mult(1)
+                    GetType(C1.Win.C1FlexGrid.C1FlexGridBase).GetMethod("FinishEdit", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Grid, {True})
+                Next
                 frm.BTN_OK.PerformClick()
             End Sub)
         FORMMDI.MNU_ViewCostAppManager()
         FORMMDI.MNU_AnalysisRun()
         Assert.Empty(Dialogs.Messages)
-        Assert.Equal("Total of All Model Costs = 200  U.S. Dollars", FORMOutput.LST_GeneralOutput.Items.Cast(Of Object).Last().ToString())
+        Assert.Equal("Total of All Model Costs = 1,700  U.S. Dollars", FORMOutput.LST_GeneralOutput.Items.Cast(Of Object).Last().ToString())
     End Sub
 
     ' Air at 68 deg. F from J1 through pipe 1 (800 ft), a branch J2 and pipe 2 (384 ft) into J3,
