@@ -242,16 +242,19 @@ Module SolveMod
                 SolverError = SolverErrorEnum.NETWORK_ERROR
             Else
                 Call SortOutputByTag()
-                ' Costs are calculated: the cost database items are attached to each pipe (through
-                ' its unique pipe: material, size and type) and junction before the sizing's
-                ' objective and the cost report take them; Cancel on the missing-cost list stops.
+                ' Costs are calculated: each pipe's unique pipe (material, size and type), and, for
+                ' a cost report or a sizing objective of costs, the cost database items of the pipes
+                ' and junctions, before the sizing's objective and the cost report take them; Cancel
+                ' on the missing-cost list stops.
                 If IsAutomatedSizingUsedAny() Or FORMMDI.costcalcMode <> costcalcmodeEnum.costcalcDoNotCalc Then
                     COMPDATA.UniquePipeSet = New CUniquePipeManager
                     For p As Integer = 1 To MaxPipeIndex
                         PipeObj(p).UniquePipeIndex = COMPDATA.UniquePipeSet.AddPipe(PipeObj(p).Material, PipeObj(p).Size, PipeObj(p).MaterialType, PipeObj(p).Number, p)
                     Next p
-                    Call SetPipeCosts()
-                    If SetAndCheckJctCosts(JctOutputOrder, RunType <> runsolverEnum.runsolverBatch) = -31 Then SolverError = SolverErrorEnum.CANCEL_SOLVER
+                    If CostSettings.CostLevel > 0 Or OptimizationData.ObjectiveCategory <> optobjCategoryEnum.optobjCatEngineering Then
+                        Call SetPipeCosts()
+                        If SetAndCheckJctCosts(JctOutputOrder, RunType <> runsolverEnum.runsolverBatch) = -31 Then SolverError = SolverErrorEnum.CANCEL_SOLVER
+                    End If
                 End If
                 If SolverError <> SolverErrorEnum.NO_ERRORS Then
                 ElseIf IsDesignSearchRun(RunType) Then
