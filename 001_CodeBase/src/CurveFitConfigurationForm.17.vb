@@ -414,6 +414,11 @@ Partial Friend Class CurveFitConfigurationForm
         Me.Width = 650
         Me.Height = 550
         Me.MinimumSize = New System.Drawing.Size(New System.Drawing.Point(485, 450))
+        ' The pump, solid and reference density panels would take the room of the fluid data grid.
+        PNL_PumpConfigType.Visible = False
+        PNL_SolidProps.Visible = False
+        PNL_RefDensity.Visible = False
+        TAB_PumpData.Text = "Fluid &Data"
         GRD_Data.FrozenRows = 2
         ' Every data-row loop in this form starts at FirstDataRowOffset + 1. This has to be set
         ' from the frozen rows before any rows are read or written.

@@ -81,12 +81,14 @@ Public Class DatabaseImportTests
     ' fitted and OK'd, is listed with the fluid database's fluids in System Properties.
     <Fact>
     Public Sub AddedFluidIsListedInSystemProperties()
+        Dim GridOnPage As Boolean
         Dialogs.Answer(Of FluidEditListForm)(Sub(f)
                                                  f.BTN_AddFluid.PerformClick()
                                                  f.BTN_Close.PerformClick()
                                              End Sub)
         Dialogs.Answer(Of CurveFitConfigurationForm)(
             Sub(f)
+                GridOnPage = f.TAB_PumpData.ClientRectangle.Contains(f.GRD_Data.Bounds)
                 f.TXT_Name.Text = "Argon"
                 f.TXT_MinTemp.Text = "0"
                 f.TXT_MaxTemp.Text = "600"
@@ -108,6 +110,8 @@ Public Class DatabaseImportTests
             End Sub)
         FORMMDI.MNU_DatabaseFluid()
         Assert.Empty(Dialogs.Messages)
+        ' The data grid lies whole on its tab page, not pushed out by panels of other uses.
+        Assert.True(GridOnPage)
         Dim Listed As New List(Of String)
         Dialogs.Answer(Of SystemPropertiesForm_Arrow)(Sub(f)
                                                           f.OPT_Database_RENVEVIAStandard.Checked = True
