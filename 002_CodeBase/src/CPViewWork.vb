@@ -1488,7 +1488,11 @@ Module CPViewWork
     Dim SaveReplyIndex As Integer
     Dim FindPropType As propertyEnum
 
-    If Not RangeCheck() Then Exit Sub
+    ' A refused range adds no row: the caller clears the output.
+    If Not RangeCheck() Then
+      CancelOp = True
+      Exit Sub
+    End If
     Call GetRangeSettings(SaveReplyIndex, VarValue1, VarValue2, Increment)
 
 

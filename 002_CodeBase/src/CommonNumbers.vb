@@ -300,7 +300,8 @@ Partial Module CommonNumbers
             If (IsNumeric(InString)) Then
                 CSingle = CSng(InString)
             Else
-                CSingle = Val(InString)
+                ' Text that is not a number raises the conversion error, as in CDouble.
+                CSingle = CSng(InString)
             End If
         Else
             CSingle = 0.0

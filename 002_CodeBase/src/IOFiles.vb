@@ -1356,7 +1356,12 @@ CouldntReadINI:
             ReadMod.SplitValueAndUnits(inputLine, ParameterData.AtmosphericPressure, ParameterData.AtmosphericPressureUnits, ErrLocation)
             If Len(ErrLocation) > 0 Then GoTo GetUnitPrefError
 
-            ParameterData.PAtmPSIA = ConvertPressure(ParameterData.AtmosphericPressure, ParameterData.AtmosphericPressureUnits, "psia")
+            ' A box left empty is saved with EMPTY_VALUE units and stands for the standard pressure.
+            If ParameterData.AtmosphericPressureUnits = EMPTY_VALUE Then
+                ParameterData.PAtmPSIA = 14.7
+            Else
+                ParameterData.PAtmPSIA = ConvertPressure(ParameterData.AtmosphericPressure, ParameterData.AtmosphericPressureUnits, "psia")
+            End If
 
         Else
             ParameterData.PAtmPSIA = 14.7 'standard if not in initialization file

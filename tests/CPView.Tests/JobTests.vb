@@ -265,6 +265,48 @@ Public Class JobTests
         Assert.True(StillOpen)
     End Sub
 
+    ' Nitrogen at 150 kPa (g), 300 K, with the atmospheric pressure box emptied (the standard
+    ' 14.7 psia): 21.7557 + 14.7 = 36.4557 psia, also after the project is saved and reopened.
+    <Fact>
+    Public Sub EmptiedAtmosphericPressureReopensAsTheStandardPressure()
+        Dim CpvFile As String = TempFile("Gauge.cpv")
+        Dialogs.Answer(Of UnitPreferenceForm)(
+            Sub(frm)
+                frm.TXT_AtmosphericPressure.Text = ""
+                frm.BTN_OK.PerformClick()
+            End Sub)
+        MainForm.MNU_Tools_UnitPrefs.PerformClick()
+        PickFluid("nitrogen")
+        Assert.True(Calculate(inputmodeEnum.inputmodeSingle, propertyEnum.propertyPressure, "kPa (g)", {"150"},
+                              propertyEnum.propertyTemperature, "deg. K", {"300"}))
+        Dialogs.AnswerFile(CpvFile)
+        MainForm.MNU_File_SaveAs.PerformClick()
+        MainForm.MNU_File_New.PerformClick()
+
+        Dialogs.AnswerFile(CpvFile)
+        MainForm.MNU_File_Open.PerformClick()
+        Assert.True(CalculateAsShown(inputmodeEnum.inputmodeSingle))
+        Assert.Equal(36.4557, Number(Result(propertyEnum.propertyPressure, 1)), 3)
+    End Sub
+
+    <Fact>
+    Public Sub TextAsMixtureFractionIsRefused()
+        Dim Added As Object = Nothing
+        Dialogs.AnswerMessage(DialogResult.OK)
+        Dialogs.Answer(Of CreateMixtureForm)(
+            Sub(frm)
+                FillFluidList(frm)
+                frm.LVW_AvailableFluids.Items.Cast(Of ListViewItem).First(Function(i) i.Text = "nitrogen").Selected = True
+                frm.TXT_Fraction.Text = "12abc"
+                frm.BTN_AddToMixture.PerformClick()
+                Added = frm.GRD_Composition(1, 1).Value
+                frm.BTN_Cancel.PerformClick()
+            End Sub)
+        MainForm.BTN_CreateMixture.PerformClick()
+        Assert.Contains("Improper entry for Fraction.", Dialogs.Messages)
+        Assert.Null(Added)
+    End Sub
+
     <Fact>
     Public Sub ProjectSaveAsNewOpenAndLastFiles()
         Dim CpvFile As String = TempFile("Boiling.cpv")
