@@ -498,7 +498,12 @@ Friend Class AFTDiagram
                         BandWidth += Math.Max(0, grd.ColWidth(c))
                     Next
                     While mCustomRow < grd.Rows
+                        ' A row is as tall as its tallest cell: a heading's units are on its
+                        ' further lines.
                         Dim h As Single = g.MeasureString("Xg", grd.Font).Height
+                        For Each c As Integer In Band
+                            If grd.ColWidth(c) > 0 Then h = Math.Max(h, g.MeasureString(grd.TextMatrix(mCustomRow, c), grd.Font, grd.ColWidth(c)).Height)
+                        Next
                         If y > Area.Top AndAlso y + h > Area.Bottom Then
                             e.HasMorePages = True
                             Exit Sub

@@ -78,6 +78,8 @@ Partial Module Dialog
                 MsgBox("Failed to open file (may be read-only): " & ProjectPathName, vbApplicationModal, AFTAppName)
                 Exit Sub
             End Try
+            ' The model's folder, where its output files lie.
+            ProjectDir = System.IO.Path.GetDirectoryName(ProjectPathName)
         End If
 
         WriteXMLModelFile()
@@ -305,6 +307,8 @@ Partial Module Dialog
         ' EXE_Mode.
         If ErrorTrap = False Then On Error GoTo 0
         FORMWorkspace.DiagramWS.AFTClear()
+        ' The model's folder, where its output files lie, before its scenarios name them.
+        ProjectDir = System.IO.Path.GetDirectoryName(ProjectPathName)
         OpenBuildFile(ErrorNum)
 
         If EXE_Mode Then On Error Resume Next

@@ -382,6 +382,9 @@ SkipGraphGroupCode:
 #Region "Graph Formatting"
 
     Public Sub SetupFormatMenu(ByVal area As GraphAreaEnum, Optional ByVal Center As Boolean = False)
+        ' Filling the scale boxes leaves the chart as it is; a value typed in them afterwards
+        ' changes the axis (TextBoxTextChanged).
+        doTextchange = False
         ' These are re-enabled on every call because the YAxis2 case can disable them.
         txtMax.Enabled = True
         txtMin.Enabled = True
@@ -535,6 +538,7 @@ SkipGraphGroupCode:
                     Me.txtMajor.Enabled = True
                 End If
         End Select
+        doTextchange = True
     End Sub
 
 #End Region

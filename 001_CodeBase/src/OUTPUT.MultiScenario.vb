@@ -20,10 +20,13 @@ Partial Module OUTPUT
     End Sub
 
     ' Lays out the output window after its grids were rebuilt: the output toolbar spans the
-    ' window and the panels of the tabs are re-expanded, as a resize of the window does.
+    ' window, the panel box fills the window below its top strip and the panels of the tabs are
+    ' re-expanded, as a resize of the window does.
     Public Sub ArrangeFormOutput()
         If FORMOutput Is Nothing Then Exit Sub
         FORMMenus.tsb_Output.Width = FORMOutput.Width
+        FORMOutput.pnlTabs.Dock = DockStyle.Fill
+        FORMOutput.pnlTabs.BringToFront()
         RENVEVIAPanelXpand.ExpandAllPanels(FORMOutput.pnlTabs, False)
     End Sub
 

@@ -163,6 +163,10 @@ Partial Friend Class OutputForm
 			' Errors during resize are ignored so that resizing the window cannot raise an
 			' exception.
 			FORMMenus.tsb_Output.Width = Me.Width
+			' The panel box takes the window's client area below its top strip (the directions
+			' label, when shown) and above the bars docked at the bottom, laid out last of them.
+			pnlTabs.Dock = DockStyle.Fill
+			pnlTabs.BringToFront()
 			RENVEVIAPanelXpand.ExpandAllPanels(pnlTabs, False)
 		Catch ex As Exception
 		End Try

@@ -242,6 +242,31 @@ Public Class GraphOutputTests
         Assert.Contains(Lines, Function(l) l.TrimStart().StartsWith("2 ") AndAlso l.Contains("14.7000"))
     End Sub
 
+    ' The two-pressure model saved in a folder of its own and run as a time simulation (behind
+    ' the module's check): its steps are written to Beside_1.out beside the model.
+    <Fact>
+    Public Sub TimeSimulationWritesItsOutFileBesideTheModel()
+        BuildTwoPressureModel()
+        Dim Folder As String = IO.Path.Combine(TempFolder, "Beside")
+        If IO.Directory.Exists(Folder) Then IO.Directory.Delete(Folder, True)
+        Dialogs.AnswerFile(IO.Path.Combine(IO.Directory.CreateDirectory(Folder).FullName, "Beside.aro"))
+        FORMMDI.MNU_FileSaveAs()
+        XTSEnabled = True
+        Try
+            FORMMDI.AnalysisType = analysisTypeEnum.analysisTypeTransientXTS
+            With TransientControl
+                .StartTime = 0 : .StopTime = 1 : .TimeStep = 0.5 : .Frequency = 1
+            End With
+            FORMMDI(ChecklistEnum.checkListTransientControl) = True
+            FORMMDI.MNU_AnalysisRun()
+        Finally
+            XTSEnabled = False
+            TransOutFile.CloseFile(False)
+        End Try
+        Assert.True(IO.File.Exists(IO.Path.Combine(Folder, "Beside_1.out")))
+        Assert.Empty(Dialogs.Messages)
+    End Sub
+
     ' Mass flow along pipes 1 and 2: 0.0119 lbm/s over the first 1000 ft, 0.0031 lbm/s over the next.
     <Fact>
     Public Sub GraphSetMadeSelectedAndAppliedAfterTheStart()
@@ -382,6 +407,29 @@ Public Class GraphOutputTests
         Assert.Equal("Flow Length", FORMGraph.txtGr.Text)
         FORMGraph.txtGr.Text = "Distance"
         Assert.Equal("Distance (feet)", FORMGraph.GraphAxisX.Title.Text)
+        Assert.Empty(Dialogs.Messages)
+    End Sub
+
+    ' The X-Axis command of the Format menu on a profile of pipe 1 (0 to 1000 ft): with automatic
+    ' scaling off, a maximum of 600 typed in its box is the axis's maximum.
+    <Fact>
+    Public Sub ATypedXAxisMaximumIsTheAxisMaximum()
+        BuildTwoPressureModel()
+        FORMMDI.MNU_AnalysisRun()
+        FORMMDI.SetActiveForm(FormGraphTabber)
+        FORMMDIControls.tabTop.SelectedTabPage = FORMMDIControls.tbGraphList
+        With FORMGraphData
+            .tab_Specs.SelectedTabPage = .tab_Profile
+            .chklst_ProfilePipes.SetItemChecked(0, True)
+            .btn_Apply.PerformClick()
+        End With
+        Dim Links = Function(Items As ToolStripItemCollection, Cmd As C1.Win.C1Command.C1Command) Items.Cast(Of ToolStripItem)().First(Function(i) TypeOf i.Tag Is C1.Win.C1Command.C1CommandLink AndAlso CType(i.Tag, C1.Win.C1Command.C1CommandLink).Command Is Cmd)
+        Dim Format As ToolStripDropDownItem = CType(Links(FORMGraph.tsb_Graph_Results.Items, FORMGraph.cmFormat), ToolStripDropDownItem)
+        Links(Format.DropDownItems, FORMGraph.tb_Gr_FmtAxisX).PerformClick()
+        Assert.Equal(1000.0, CDbl(FORMGraph.txtMax.Text), 1)
+        FORMGraph.chkAutoScale.Checked = False
+        FORMGraph.txtMax.Text = "600"
+        Assert.Equal(600.0, CDbl(FORMGraph.GraphAxisX.WholeRange.MaxValue))
         Assert.Empty(Dialogs.Messages)
     End Sub
 
