@@ -1836,13 +1836,15 @@ Module SolveMod
         SolverError = SolverErrorEnum.NOT_CONVERGED
     End Sub
 
+    Private HeatTIn() As Double 'deg R, stagnation, by junction (BalanceEnergy)
+
     ''' <summary>
     ''' Energy balance with adiabatic pipes: the stagnation temperature of a free node is the
     ''' flow-weighted mean of the stagnation temperatures of all streams entering it, a stream
     ''' through a pump or compressor raised by its compression (CompressorTempRise); the node
     ''' downstream of a heat exchanger (its own node, or the outlet of its loss element) takes its
-    ''' heat (HeatExchangerOutletT). Repeated until the temperatures settle (a node's inflow may
-    ''' come from another free node).
+    ''' heat (HeatExchangerOutletT), and HeatTIn keeps the temperature flowing into that heat.
+    ''' Repeated until the temperatures settle (a node's inflow may come from another free node).
     ''' </summary>
     Private Sub BalanceEnergy()
         Dim Sweep, n, e, j As Integer
@@ -1850,6 +1852,7 @@ Module SolveMod
         Dim HeatJct(NumNodes) As Integer
         Dim MaxChange, NewT As Double
 
+        ReDim HeatTIn(MaxJctIndex)
         For n = 1 To NumNodes
             j = NodeJct(n)
             If JctObj(j).JctType = JunctionTypeEnum.HEAT_EXCH And JctNodeIn(j) = JctNodeOut(j) And JctNodeExit(j) = 0 Then HeatJct(n) = j
@@ -1882,7 +1885,10 @@ Module SolveMod
             For n = 1 To NumNodes
                 If Not NodeFixed(n) And SumM(n) > 0 Then
                     NewT = SumMT(n) / SumM(n)
-                    If HeatJct(n) > 0 Then NewT = HeatExchangerOutletT(HeatJct(n), NewT, SumM(n))
+                    If HeatJct(n) > 0 Then
+                        HeatTIn(HeatJct(n)) = NewT
+                        NewT = HeatExchangerOutletT(HeatJct(n), NewT, SumM(n), n)
+                    End If
                     MaxChange = Math.Max(MaxChange, Math.Abs(NewT - NodeT(n)))
                     NodeT(n) = NewT
                 End If
@@ -1910,21 +1916,61 @@ Module SolveMod
     End Function
 
     ''' <summary>
-    ''' Stagnation temperature (deg. R) leaving heat exchanger j for the flow Mdot (lbm/sec) entering
-    ''' it at TIn: TIn raised by its heat rate (Btu/sec) over mdot cp, by its temperature rise or by
-    ''' its enthalpy rise over cp, or its controlled discharge temperature (a static one taken as
-    ''' the stagnation temperature); the types that exchange heat with a second stream leave TIn.
+    ''' Stagnation temperature (deg. R) leaving heat exchanger j at its node n for the flow Mdot
+    ''' (lbm/sec) entering it at TIn: TIn raised by its heat rate (Btu/sec) over mdot cp, by its
+    ''' temperature rise or by its enthalpy rise over cp, its controlled discharge temperature (a
+    ''' static one raised by the dynamic temperature V^2 / (2 cp gc J) of the flow leaving n into
+    ''' its pipe), or for the types that exchange heat with a second stream TIn raised by
+    ''' eff Cmin (T2 - TIn) / (mdot cp), eff its effectiveness (HexEffectiveness) for
+    ''' NTU = U A / Cmin, C = mdot cp of each stream and T2 the second stream's inlet temperature.
     ''' </summary>
-    Private Function HeatExchangerOutletT(ByVal j As Integer, ByVal TIn As Double, ByVal Mdot As Double) As Double
+    Private Function HeatExchangerOutletT(ByVal j As Integer, ByVal TIn As Double, ByVal Mdot As Double, ByVal n As Integer) As Double
+        Dim CSys, CSec, CMin, PStatic, TStatic, Rho, V, Mach, Sonic As Double
         With JctObj(j).JHeatExch
             Select Case .HexType
                 Case HexEnum.HexHeatInConstant : Return TIn + .HeatRateSolver / (Mdot * GasCp())
-                Case HexEnum.HexControlledDischargeTempStatic, HexEnum.HexControlledDischargeTempStag : If .DischargeTemperatureSolver > 0 Then Return .DischargeTemperatureSolver
+                Case HexEnum.HexParallelFlow To HexEnum.HexShellOnePassTubeTwoPass
+                    CSys = Mdot * GasCp()
+                    CSec = .SecondFlowRateSolver * .SecondSpecificHeatSolver
+                    CMin = Math.Min(CSys, CSec)
+                    If CMin > 0 Then Return TIn + HexEffectiveness(.HexType, .SecondConvCoefficientSolver * .SecondAreaSolver / 3600 / CMin, CMin / Math.Max(CSys, CSec), CSys <= CSec) * CMin * (.SecondInletTempSolver - TIn) / CSys
+                Case HexEnum.HexControlledDischargeTempStatic
+                    If .DischargeTemperatureSolver <= 0 Then Return TIn
+                    For k As Integer = 1 To JctObj(j).NumberOfPipes
+                        Dim p As Integer = JctObj(j).PipeIndex(k)
+                        Dim e As Integer = If(p > 0, PipeElem(p), 0)
+                        If e > 0 AndAlso ((ElemFrom(e) = n And ElemMdot(e) > 0) Or (ElemTo(e) = n And ElemMdot(e) < 0)) Then
+                            Call StaticState(ElemMdot(e), PipeObj(p).Area(diaChangeEnum.diaSolver), NodeP(n), NodeT(n), PStatic, TStatic, Rho, V, Mach, Sonic)
+                        End If
+                    Next k
+                    Return .DischargeTemperatureSolver + V * V / (2 * GasCp() * GC * FT_LBF_PER_BTU)
+                Case HexEnum.HexControlledDischargeTempStag : If .DischargeTemperatureSolver > 0 Then Return .DischargeTemperatureSolver
                 Case HexEnum.HexTemperatureStagRise : Return TIn + .TemperatureRiseSolver
                 Case HexEnum.HexEnthalpyStagRise : Return TIn + .EnthalpyRiseSolver / GasCp()
             End Select
         End With
         Return TIn
+    End Function
+
+    ''' <summary>
+    ''' Effectiveness of a heat exchanger of type HexType for its number of transfer units NTU and
+    ''' capacity ratio Cr = Cmin / Cmax (Incropera and DeWitt, Table 11.3): parallel flow,
+    ''' counter-flow, cross-flow with both streams unmixed, with one stream mixed (the system's for
+    ''' HexCrossFlowSystemMixed, the second's for HexCrossFlowSecondaryMixed; SystemMin when the
+    ''' system stream has Cmin), and shell and tube with one shell pass.
+    ''' </summary>
+    Private Function HexEffectiveness(ByVal HexType As Integer, ByVal NTU As Double, ByVal Cr As Double, ByVal SystemMin As Boolean) As Double
+        Dim S As Double = Math.Sqrt(1 + Cr * Cr)
+        Select Case HexType
+            Case HexEnum.HexParallelFlow : Return (1 - Math.Exp(-NTU * (1 + Cr))) / (1 + Cr)
+            Case HexEnum.HexCounterFlow
+                If Cr >= 1 Then Return NTU / (1 + NTU)
+                Return (1 - Math.Exp(-NTU * (1 - Cr))) / (1 - Cr * Math.Exp(-NTU * (1 - Cr)))
+            Case HexEnum.HexCrossFlowBothUnmixed : Return 1 - Math.Exp(NTU ^ 0.22 / Cr * (Math.Exp(-Cr * NTU ^ 0.78) - 1))
+            Case HexEnum.HexShellOnePassTubeTwoPass : Return 2 / (1 + Cr + S * (1 + Math.Exp(-NTU * S)) / (1 - Math.Exp(-NTU * S)))
+        End Select
+        If (HexType = HexEnum.HexCrossFlowSystemMixed) = SystemMin Then Return 1 - Math.Exp(-(1 - Math.Exp(-Cr * NTU)) / Cr) 'Cmin mixed
+        Return (1 - Math.Exp(-Cr * (1 - Math.Exp(-NTU)))) / Cr 'Cmax mixed
     End Function
 
     ''' <summary>Gaussian elimination with partial pivoting; B is replaced by the solution.</summary>
@@ -2073,6 +2119,8 @@ Module SolveMod
                 n = JctNodeIn(j)
                 .PStagIn = NodeP(n)
                 .TStagIn = NodeT(n)
+                'a heat exchanger with no loss element takes its heat at its one node: its inlet is the flow into that heat
+                If JctNodeOut(j) = n And HeatTIn(j) > 0 Then .TStagIn = HeatTIn(j)
                 .PStagOut = NodeP(JctNodeOut(j))
                 .TStagOut = NodeT(JctNodeOut(j))
                 'a junction discharging from its one pipe: its outlet is the pressure it discharges to

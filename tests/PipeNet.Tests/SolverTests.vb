@@ -413,6 +413,38 @@ Public Class SolverTests
         Assert.InRange(PipeResults(2).TStag1, 649.66 - 0.2, 649.66 + 0.2)
     End Sub
 
+    ' Counter-flow heat exchanger, K 5, area 2 ft2, U 60 Btu/hr-ft2-R, a second stream of 0.3
+    ' lbm/s, cp 1 Btu/lbm-R, in at 300 deg. F (759.67 R): effectiveness (1 - exp(-NTU (1 - Cr))) /
+    ' (1 - Cr exp(-NTU (1 - Cr))) for NTU = UA / Cmin, Cr = Cmin / Cmax, the gas's C = mdot cp
+    ' the smaller. Hand (pipe 2 solved at the outlet temperature): mdot = 0.100297 lbm/s, NTU
+    ' 1.3850, Cr 0.08023, effectiveness 0.73678, outlet 527.67 + 0.73678 x 232 = 698.60 R.
+    <Fact>
+    Public Sub CounterFlowHeatExchangerTakesItsEffectiveness()
+        Dim j As Integer = BuildJunctionModel(JunctionTypeEnum.HEAT_EXCH, 1)
+        SetInWindow(Of HexForm)(j, Sub(f)
+                                       f.OPT_Loss_KConstant.Checked = True
+                                       f.TXT_Loss.Text = "5"
+                                       f.CMB_HeatExchangerType.SelectedIndex = f.CMB_HeatExchangerType.AFTListGetIndex(HexEnum.HexCounterFlow)
+                                       f.TXT_Thermal_HeatTransferArea.Text = "2"
+                                       f.CMB_ThermalUnits_HeatTransferArea.Text = "feet2"
+                                       f.TXT_Thermal_OverallHeatTransfer.Text = "60"
+                                       f.CMB_ThermalUnits_OverallHeatTransfer.Text = "Btu/hr-ft2-R"
+                                       f.TXT_Thermal_FlowRate.Text = "0.3"
+                                       f.CMB_ThermalUnits_FlowRate.Text = "lbm/sec"
+                                       f.TXT_Thermal_SpecificHeat.Text = "1"
+                                       f.CMB_ThermalUnits_SpecificHeat.Text = "Btu/lbm-R"
+                                       f.TXT_Thermal_InletTemperature.Text = "300"
+                                       f.CMB_ThermalUnits_InletTemperature.Text = "deg. F"
+                                       f.BTN_OK.PerformClick()
+                                   End Sub)
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(PipeResults(1).Mdot, 0.100297 * 0.999, 0.100297 * 1.001)
+        Assert.InRange(JctResults(j).TStagOut, 698.6 - 0.2, 698.6 + 0.2)
+    End Sub
+
     ' Compressor of a fixed compression ratio 1.4, adiabatic, from 14.7 to 16 psia: its outlet at
     ' T1 r^((k-1)/k) = 527.67 x 1.4^(0.4/1.4) = 580.92 R, at which pipe 2 carries the gas. Hand:
     ' compressor inlet 12.7077 psia, mdot = 0.092382 lbm/s (0.094371 with the gas left at T1).
