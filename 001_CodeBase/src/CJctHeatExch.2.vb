@@ -331,7 +331,7 @@ Partial Friend Class CJctHeatExch
                 HeatRateSolver = HeatRate * Convert_To_Btu_p_s(HeatRateUnits)
                 HexHeatRate = HeatRateSolver
 
-            Case 1, 2, 3, 4, 5, 6 'direct or designed HEX  area, conv coeff and heat rate
+            Case 1, 2, 3, 4, 5, 6, 9 'direct or designed HEX  area, conv coeff and heat rate
                 SecondAreaSolver = SecondArea * Convert_To_Feet_Squared(SecondAreaUnits)
                 SecondConvCoefficientSolver = SecondConvCoefficient * Convert_To_Btu_p_hr_ft2_R(SecondConvCoefficientUnits)
                 ' When a thermal network is linked, secondary flow, inlet temperature and specific

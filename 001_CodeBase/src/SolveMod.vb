@@ -1929,7 +1929,7 @@ Module SolveMod
         With JctObj(j).JHeatExch
             Select Case .HexType
                 Case HexEnum.HexHeatInConstant : Return TIn + .HeatRateSolver / (Mdot * GasCp())
-                Case HexEnum.HexParallelFlow To HexEnum.HexShellOnePassTubeTwoPass
+                Case HexEnum.HexParallelFlow To HexEnum.HexShellOnePassTubeTwoPass, HexEnum.HexShellTwoPassTubeFourPass
                     CSys = Mdot * GasCp()
                     CSec = .SecondFlowRateSolver * .SecondSpecificHeatSolver
                     CMin = Math.Min(CSys, CSec)
@@ -1957,7 +1957,7 @@ Module SolveMod
     ''' capacity ratio Cr = Cmin / Cmax (Incropera and DeWitt, Table 11.3): parallel flow,
     ''' counter-flow, cross-flow with both streams unmixed, with one stream mixed (the system's for
     ''' HexCrossFlowSystemMixed, the second's for HexCrossFlowSecondaryMixed; SystemMin when the
-    ''' system stream has Cmin), and shell and tube with one shell pass.
+    ''' system stream has Cmin), and shell and tube with one or two shell passes.
     ''' </summary>
     Private Function HexEffectiveness(ByVal HexType As Integer, ByVal NTU As Double, ByVal Cr As Double, ByVal SystemMin As Boolean) As Double
         Dim S As Double = Math.Sqrt(1 + Cr * Cr)
@@ -1968,6 +1968,12 @@ Module SolveMod
                 Return (1 - Math.Exp(-NTU * (1 - Cr))) / (1 - Cr * Math.Exp(-NTU * (1 - Cr)))
             Case HexEnum.HexCrossFlowBothUnmixed : Return 1 - Math.Exp(NTU ^ 0.22 / Cr * (Math.Exp(-Cr * NTU ^ 0.78) - 1))
             Case HexEnum.HexShellOnePassTubeTwoPass : Return 2 / (1 + Cr + S * (1 + Math.Exp(-NTU * S)) / (1 - Math.Exp(-NTU * S)))
+            Case HexEnum.HexShellTwoPassTubeFourPass
+                'two shell passes in series, each a one-shell-pass exchanger of NTU / 2
+                Dim E1 As Double = HexEffectiveness(HexEnum.HexShellOnePassTubeTwoPass, NTU / 2, Cr, SystemMin)
+                If Cr >= 1 Then Return 2 * E1 / (1 + E1)
+                Dim F As Double = ((1 - E1 * Cr) / (1 - E1)) ^ 2
+                Return (F - 1) / (F - Cr)
         End Select
         If (HexType = HexEnum.HexCrossFlowSystemMixed) = SystemMin Then Return 1 - Math.Exp(-(1 - Math.Exp(-Cr * NTU)) / Cr) 'Cmin mixed
         Return (1 - Math.Exp(-Cr * (1 - Math.Exp(-NTU)))) / Cr 'Cmax mixed
