@@ -248,7 +248,8 @@ Partial Module GlobalMod
 
     ''' <summary>
     ''' Unit families by their UnitFamily index (SetUpUnitArray). Head and elevation are lengths;
-    ''' rotational speed is kept with the time inverse units.
+    ''' a rotational speed, as a percent open, is given in the percent and fractional units
+    ''' (Percent, Decimal).
     ''' </summary>
     Public Enum UnitFamilyEnum
         ufHEAD = 0
@@ -259,7 +260,7 @@ Partial Module GlobalMod
         ufPRESSURE = 6
         ufPRESSURE_DIFF = 11
         ufTIME = 24
-        ufROT_SPEED = 39
+        ufROT_SPEED = 22
         UnitOrder_Head = 0
         UnitOrder_MassFlow = 5
         UnitOrder_Pressure = 6

@@ -21,6 +21,12 @@ Partial Module SolveMod
     Public OutputTimeStep As Integer = -1
 
     ''' <summary>
+    ''' Whether each check, relief or control valve junction was open (ValveOpen) at the last
+    ''' solved step of the time simulation; Nothing before its first.
+    ''' </summary>
+    Private ValveWasOpen() As Boolean
+
+    ''' <summary>
     ''' True when this run is a time simulation: transient analysis with the XTS module, a normal or
     ''' batch run.
     ''' </summary>
@@ -58,6 +64,7 @@ Partial Module SolveMod
         End With
 
         Call SetupBasicInternalJctArrays(analysisTypeEnum.analysisTypeTransientXTS)
+        ValveWasOpen = Nothing
         For j = 1 To MaxJctIndex
             If JctObj(j) IsNot Nothing Then JctObj(j).SetupTransientData()
         Next j
@@ -110,10 +117,21 @@ Partial Module SolveMod
     ''' state (EventMet): TransEventFlag counts it (1 the first event, 2 the second), EventStartTime
     ''' and TimeLastEvent become this time, and from the next step its TransientUpdate runs that
     ''' event's table from this time. A single event is taken once; a dual one awaits its second
-    ''' event after the first, and a cyclic one its first again after the second.
+    ''' event after the first, and a cyclic one its first again after the second. The valves'
+    ''' states are then kept for the next step (ValveWasOpen; at the first, they are this step's).
     ''' </summary>
     Private Sub CheckJctEvents()
         Dim j, n As Integer
+        Dim Open(MaxJctIndex) As Boolean
+
+        For j = 1 To MaxJctIndex
+            If JctObj(j) Is Nothing Then Continue For
+            Select Case JctObj(j).JctType
+                Case JunctionTypeEnum.CHECK_VALVE, JunctionTypeEnum.RELIEF_VALVE, JunctionTypeEnum.CONTROL_VALVE
+                    Open(j) = ValveOpen(j)
+            End Select
+        Next j
+        If ValveWasOpen Is Nothing Then ValveWasOpen = Open
 
         For j = 1 To MaxJctIndex
             If JctObj(j) Is Nothing Then Continue For
@@ -129,6 +147,7 @@ Partial Module SolveMod
                 End If
             End With
         Next j
+        ValveWasOpen = Open
     End Sub
 
     ''' <summary>
@@ -136,9 +155,12 @@ Partial Module SolveMod
     ''' value of its parameter in solver units (the simulation time; the time since the junction's
     ''' last event; a pipe's static or stagnation pressure, volumetric flow or velocity at its
     ''' inlet or outlet, or its mass flow; the static or stagnation pressure difference across a
-    ''' junction or between two pipes' locations; a spray's outflow; a tank's pressure) compared
-    ''' with EventValueSolver by the event's operator (Equal To within 0.1 %). Events on a valve's
-    ''' state or opening or a compressor's speed, which the solver does not give, never hold.
+    ''' junction or between two pipes' locations; a spray's outflow; a tank's pressure; a
+    ''' compressor's speed, a fraction of its curve's; a valve's percent open, OpenPctSolver as a
+    ''' fraction) compared with EventValueSolver by the event's operator (Equal To within 0.1 %).
+    ''' An event on a check, relief or control valve's state holds when the valve is in the state
+    ''' that the event frame stored in EventValueSolver (ValveOpen): 0 open, 1 closed, 3 opened
+    ''' and 4 closed since the last step.
     ''' </summary>
     Private Function EventMet(ByVal j As Integer, ByVal n As Integer) As Boolean
         Dim Value As Double
@@ -172,6 +194,25 @@ Partial Module SolveMod
                                 Value = .PStagIn
                         End Select
                     End With
+                Case eventEnum.eventPumpSpeed
+                    If Obj <= 0 Then Return False
+                    Value = JctResults(Obj).Speed
+                Case eventEnum.eventValvePercentOpen
+                    If Obj <= 0 OrElse JctObj(Obj).JctType <> JunctionTypeEnum.VALVE Then Return False
+                    Value = JctObj(Obj).JValve.OpenPctSolver / 100
+                Case eventEnum.eventCheckValve, eventEnum.eventReliefValve, eventEnum.eventControlValve
+                    If Obj <= 0 Then Return False
+                    Select Case CInt(.EventValueSolver(n))
+                        Case 0
+                            Return ValveOpen(Obj)
+                        Case 1
+                            Return Not ValveOpen(Obj)
+                        Case 3
+                            Return ValveOpen(Obj) And Not ValveWasOpen(Obj)
+                        Case 4
+                            Return ValveWasOpen(Obj) And Not ValveOpen(Obj)
+                    End Select
+                    Return False
                 Case Else
                     Return False
             End Select
@@ -211,6 +252,22 @@ Partial Module SolveMod
             End Select
             Return .Mdot
         End With
+    End Function
+
+    ''' <summary>
+    ''' True when the valve of junction j is open on the solved state: a relief valve held open
+    ''' (ElemHeld), a control valve passing flow (none when it has failed closed), any other
+    ''' valve passing flow forward, from its inlet to its outlet; a valve with no loss element is
+    ''' closed by its special condition, else open.
+    ''' </summary>
+    Private Function ValveOpen(ByVal j As Integer) As Boolean
+        For e As Integer = 1 To NumElems
+            If ElemObj(e) <> j Or (ElemKind(e) <> 2 And ElemKind(e) <> 4 And ElemKind(e) <> 5) Then Continue For
+            If ElemKind(e) = 5 Then Return ElemHeld(e) > 0
+            If ElemKind(e) = 4 Then Return ElemMdot(e) <> 0
+            Return ElemMdot(e) > 0
+        Next e
+        Return JctObj(j).SpecialConditionSolver <= 0
     End Function
 
     ''' <summary>

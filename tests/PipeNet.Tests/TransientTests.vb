@@ -248,6 +248,61 @@ Public Class TransientTests
         Next
     End Sub
 
+    ' As above with the upstream pressure rising from 16 psia at 0 s to 20 psia at 1 s, and the
+    ' table set in the valve window's event frame to start when relief valve J4 (pipes 4 and 5, as
+    ' pipe 2, from J1 to J2; set in its window to open at 3.5 psid across it) is open. Closed, it
+    ' passes no flow, so the pressure across it is the upstream pressure less 14.7 psia: 3.3 psid
+    ' at 0.5 s, 3.7 psid at 0.6 s, so the table runs from 0.6 s. Valve flows as above: 2.4440E-5
+    ' lbm/s at 0.6 s (18.4 psia, K 5000), 1.8379E-5 at 0.7 s (18.8 psia, K 27500) and 1.6267E-5 at
+    ' 0.8 s (19.2 psia, K 50000).
+    <Fact>
+    Public Sub ValveTableStartsWhenAReliefValveOpens()
+        BuildFallingPressureModel()
+        With JctObj(JctIndexFromTag(1)).JPresKnown
+            .Pressure = 16
+            .ClearAllTransientData(0)
+            .TransientData(0).AddXYData(0, 16, 1, 0, False)
+            .TransientData(0).AddXYData(1, 20, 1, 0, False)
+            .TransientData(0).YUnits(1) = "psia"
+        End With
+        Dim Api As New AFTAPI.AFTAPIService
+        Assert.Equal("", Api.AFTAPIAddJctByCoords(JunctionTypeEnum.VALVE, 3, 250, 300))
+        AddNarrowPipe(2, 1, 3, 500)
+        AddNarrowPipe(3, 3, 2, 500)
+        Assert.Equal("", Api.AFTAPIAddJctByCoords(JunctionTypeEnum.RELIEF_VALVE, 4, 250, 500))
+        AddNarrowPipe(4, 1, 4, 500)
+        AddNarrowPipe(5, 4, 2, 500)
+        With JctObj(JctIndexFromTag(3)).JValve
+            .LossType = 1
+            .LossValueUser = 5000
+            .AddTransientData(0, 0, 5000)
+            .AddTransientData(0, 0.2, 50000)
+        End With
+        Dialogs.Answer(Of ReliefValveForm)(Sub(f)
+                                               f.TXT_Pressure.Text = "3.5"
+                                               f.BTN_OK.PerformClick()
+                                           End Sub)
+        FORMWorkspace.WorkspaceJctIndex = JctIndexFromTag(4)
+        OpenSpecWindow()
+        Dialogs.Answer(Of ValveForm)(Sub(f)
+                                         f.OPT_StartTransient_Single.Checked = True
+                                         f.CMB_EventParameter_FirstEvent.SelectedIndex = f.CMB_EventParameter_FirstEvent.FindStringExact("Relief Valve State")
+                                         f.CMB_EventOperator_FirstEvent.SelectedIndex = f.CMB_EventOperator_FirstEvent.FindStringExact("Valve Open")
+                                         f.BTN_OK.PerformClick()
+                                     End Sub)
+        FORMWorkspace.WorkspaceJctIndex = JctIndexFromTag(3)
+        OpenSpecWindow()
+        SetTimes(0.1, 1)
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.Empty(Dialogs.Messages)
+        Dim Flows() As Single = WrittenFlows(2)
+        For Each Hand As Double() In {New Double() {7, 0.00002444}, New Double() {8, 0.000018379}, New Double() {9, 0.000016267}}
+            Assert.InRange(Flows(CInt(Hand(0))), Hand(1) * 0.99, Hand(1) * 1.01)
+        Next
+    End Sub
+
     ' Started at 0.5 s, the run's first step is solved with the upstream pressure of that time (18
     ' psia), not the steady 20 psia: the written steps are those of 0.5 to 1 s.
     <Fact>
