@@ -419,6 +419,9 @@ Partial Friend Class CurveFitConfigurationForm
         PNL_SolidProps.Visible = False
         PNL_RefDensity.Visible = False
         TAB_PumpData.Text = "Fluid &Data"
+        ' The fluid constants and the reference enthalpy, which CheckFluidPropsComplete requires.
+        FRM_Constants.Visible = True
+        FRM_Enthalpy.Visible = True
         GRD_Data.FrozenRows = 2
         ' Every data-row loop in this form starts at FirstDataRowOffset + 1. This has to be set
         ' from the frozen rows before any rows are read or written.

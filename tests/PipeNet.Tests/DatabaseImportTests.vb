@@ -124,6 +124,70 @@ Public Class DatabaseImportTests
         Assert.Equal({"Air", "Argon", "Methane", "Nitrogen"}, Listed)
     End Sub
 
+    ' Database, Fluid, Add New Fluid: a gas with viscosity 0.0147 centipoise and cp 0.2 Btu/lbm-R
+    ' at 0, 300 and 600 deg. F, its molecular weight 44 and reference enthalpy typed on the Enthalpy
+    ' Data tab, picked in System Properties, from 20 to 14.7 psia at 68 deg. F through 50 ft of 0.1
+    ' ft pipe. Hand (isothermal ideal gas, smooth pipe): R = 35.122 ft-lbf/lbm-R, mu = 9.878E-6
+    ' lbm/ft-s, Re 293490, f 0.014523: mdot = 0.22769 lbm/s (as air 0.1773).
+    <Fact>
+    Public Sub AddedFluidPickedInSystemPropertiesGivesTheHandFlow()
+        Dim Shown As Boolean
+        BuildTwoPressureModel(20, 68, 50, 0.1)
+        Dialogs.Answer(Of FluidEditListForm)(Sub(f)
+                                                 f.BTN_AddFluid.PerformClick()
+                                                 f.BTN_Close.PerformClick()
+                                             End Sub)
+        Dialogs.Answer(Of CurveFitConfigurationForm)(
+            Sub(f)
+                f.TXT_Name.Text = "Gas 44"
+                f.TXT_MinTemp.Text = "0"
+                f.TXT_MaxTemp.Text = "600"
+                ' The viscosity column's units (row 2) picked from its list.
+                f.GRD_Data.StartEditing(2, 3)
+                Dim Units As ComboBox = CType(f.GRD_Data.Editor, ComboBox)
+                Units.SelectedIndex = Units.FindStringExact("centipoise")
+                Units.DroppedDown = False
+                For Each Row As String() In {New String() {"3", "0"}, New String() {"4", "300"}, New String() {"5", "600"}}
+                    For Each Cell As String() In {New String() {"1", Row(1)}, New String() {"3", "0.0147"}, New String() {"4", "0.2"}}
+                        f.GRD_Data.StartEditing(CInt(Row(0)), CInt(Cell(0)))
+                        f.GRD_Data.EditText = Cell(1)
+                        f.GRD_Data.FinishEditing(True)
+                    Next
+                Next
+                f.BTN_PerformCurveFit.PerformClick()
+                f.TAB_Data.SelectedTab = f.TAB_EnthalpyData
+                Shown = f.GRD_FluidConstants.Visible And f.TXT_RefTemp.Visible And f.TXT_RefEnthalpy.Visible
+                f.GRD_FluidConstants.StartEditing(1, 1)
+                f.GRD_FluidConstants.EditText = "44"
+                f.GRD_FluidConstants.FinishEditing(True)
+                f.TXT_RefTemp.Text = "77"
+                f.TXT_RefEnthalpy.Text = "0"
+                f.BTN_OK.PerformClick()
+                If f.Visible Then f.BTN_Cancel.PerformClick()
+            End Sub)
+        FORMMDI.MNU_DatabaseFluid()
+        Assert.True(Shown)
+        Assert.Empty(Dialogs.Messages)
+        Dialogs.Answer(Of SystemPropertiesForm_Arrow)(
+            Sub(frm)
+                frm.OPT_Database_RENVEVIAStandard.Checked = True
+                For Each Item As ListViewItem In frm.LVW_AvailableFluids.Items
+                    Item.Selected = (Item.Text = "Gas 44")
+                Next
+                frm.BTN_Add.PerformClick()
+                frm.BTN_OK.PerformClick()
+            End Sub)
+        Dialogs.AnswerMessage(DialogResult.Yes)
+        Dialogs.AnswerMessage(DialogResult.Yes)
+        FORMMDI.MNU_AnalysisFluid()
+        Assert.Equal("Gas 44", SystemData.ProjectFluid(1).FluidName)
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(PipeResults(1).Mdot, 0.22769 * 0.999, 0.22769 * 1.001)
+    End Sub
+
     <Fact>
     Public Sub EpanetImportPlacesTheNetwork()
         Dim Inp As String = TempFile("Small.inp")
