@@ -424,6 +424,9 @@ Friend Class CJctBranch
         k = AddGEGridRow(GEGrid, "Fluid", If(EmptyString(FluidName), "Unspecified", Trim(FluidName)), 0, jctbranchlistItems.jctbranchlistFluidName, "")
         k = AddGEGridRow(GEGrid, "Boundary Flow", If(UnitsExist(BoundaryFlowUnits), ToSTR(BoundaryFlow) & " " & BoundaryFlowUnits, "Unspecified"), 0, jctbranchlistItems.jctbranchlistBoundaryFlow, "")
         k = AddGEGridRow(GEGrid, "Boundary Temperature", If(UnitsExist(BoundaryTemperatureUnits), ToSTR(BoundaryTemperature) & " " & BoundaryTemperatureUnits, "Unspecified"), 0, jctbranchlistItems.jctbranchlistBoundaryTemperature, "")
+        k = AddGEGridSection(GEGrid, "Loss Coefficients", 0, 0)
+        ' RowData 111 follows the last list item.
+        k = AddGEGridRow(GEGrid, "K Factor Data", "Apply New K Factor Data", 0, 111, "")
 
         k = AddGEGridSection(GEGrid, "Optional", 0, 0)
         Parent.FillEditGridJctCommon(GEGrid, Parent, False)
@@ -436,10 +439,12 @@ Friend Class CJctBranch
 
     ''' <summary>
     ''' Copies from SourceJct the items whose Global Junction Edit row is checked, by the list item
-    ''' in RowData. Returns False.
+    ''' in RowData. K factors go pipe by pipe over the connections both branches have, from Global
+    ''' Junction Edit's "All" row to every pipe. Returns False.
     ''' </summary>
     Public Function CopyJctTypeDataFromGrid(ByRef SourceJct As CJctCommon, ByRef GEGrid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic) As Boolean
         Dim Row As Integer
+        Dim I As Integer
 
         If EXE_Mode Then On Error Resume Next
 
@@ -459,6 +464,19 @@ Friend Class CJctBranch
                             BoundaryTemperatureUnits = .BoundaryTemperatureUnits
                         Case jctbranchlistItems.jctbranchlistOptFlag
                             OptimizeFlag = .OptimizeFlag
+                        Case 111
+                            For I = 1 To System.Math.Min(NumJctTypePipes, .NumJctTypePipes)
+                                K_In(I) = .K_In(I)
+                                K_Out(I) = .K_Out(I)
+                            Next I
+                            ' Global Junction Edit's junction (JctObj(0)) holds its window's single
+                            ' "All" row as pipe 1, which goes to every pipe.
+                            If SourceJct Is JctObj(0) Then
+                                For I = 2 To NumJctTypePipes
+                                    K_In(I) = .K_In(1)
+                                    K_Out(I) = .K_Out(1)
+                                Next I
+                            End If
                     End Select
                 End If
             Next Row

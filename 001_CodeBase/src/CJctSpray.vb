@@ -272,7 +272,7 @@ Partial Friend Class CJctSpray
     ''' Copies from SourceJct's spray the items whose Global Junction Edit row (RowData, a
     ''' jctspraylistItems value as FillJctTypeGrid gives it) is checked: any loss row brings the
     ''' whole loss model. K factors and elevation deltas go pipe by pipe over the connections both
-    ''' junctions have. Returns False.
+    ''' junctions have, from Global Junction Edit's "All" row to every pipe. Returns False.
     ''' </summary>
     Public Function CopyJctTypeDataFromGrid(ByRef SourceJct As CJctCommon, ByRef GEGrid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic) As Boolean
         If EXE_Mode Then On Error Resume Next
@@ -321,11 +321,24 @@ Partial Friend Class CJctSpray
                                 K_In(i) = .K_In(i)
                                 K_Out(i) = .K_Out(i)
                             Next i
+                            ' Global Junction Edit's junction (JctObj(0)) holds its window's single
+                            ' "All" row as pipe 1, which goes to every pipe.
+                            If SourceJct Is JctObj(0) Then
+                                For i = 2 To NumJctTypePipes
+                                    K_In(i) = .K_In(1)
+                                    K_Out(i) = .K_Out(1)
+                                Next i
+                            End If
                         Case jctspraylistItems.jctsprayElevDelta
                             ElevationDeltaUnits = .ElevationDeltaUnits
                             For i = 1 To System.Math.Min(NumJctTypePipes, .NumJctTypePipes)
                                 ElevationDelta(i) = .ElevationDelta(i)
                             Next i
+                            If SourceJct Is JctObj(0) Then
+                                For i = 2 To NumJctTypePipes
+                                    ElevationDelta(i) = .ElevationDelta(1)
+                                Next i
+                            End If
                         Case jctspraylistItems.jctsprayFirstTransientData, jctspraylistItems.jctspraySecondTransientData
                             i = GEGrid.RowData(Row) - jctspraylistItems.jctsprayFirstTransientData
                             ClearAllTransientData(i)

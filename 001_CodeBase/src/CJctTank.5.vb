@@ -261,7 +261,7 @@ Partial Friend Class CJctTank
     ''' <summary>
     ''' Copies from SourceJct's tank the items whose Global Junction Edit row (RowData, as
     ''' FillJctTypeGrid numbers them) is checked. K factors go pipe by pipe over the connections
-    ''' both tanks have. Returns False.
+    ''' both tanks have, from Global Junction Edit's "All" row to every pipe. Returns False.
     ''' </summary>
     Public Function CopyJctTypeDataFromGrid(ByRef SourceJct As CJctCommon, ByRef GEGrid As C1FlexGridClassic) As Boolean
 
@@ -316,6 +316,16 @@ Partial Friend Class CJctTank
                                 LossType(I) = .LossType(I)
                                 R_D(I) = .R_D(I)
                             Next I
+                            ' Global Junction Edit's junction (JctObj(0)) holds its window's single
+                            ' "All" row as pipe 1, which goes to every pipe.
+                            If SourceJct Is JctObj(0) Then
+                                For I = 2 To NumJctTypePipes
+                                    K_In(I) = .K_In(1)
+                                    K_Out(I) = .K_Out(1)
+                                    LossType(I) = .LossType(1)
+                                    R_D(I) = .R_D(1)
+                                Next I
+                            End If
                         Case 121
                             TransientModel = .TransientModel
                         Case 122, 123

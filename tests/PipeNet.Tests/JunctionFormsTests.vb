@@ -319,6 +319,42 @@ Public Class JunctionFormsTests
         Assert.Equal("psia", JctObj(T).JTank.SurfacePressureUnits)
     End Sub
 
+    ' Edit, Global Junction Edit, Tanks: the tank window's single "All" row gives K in 4 and K out
+    ' 2, and the K Factor Data row, applied to a tank of two pipes, sets them for both pipes.
+    <Fact>
+    Public Sub GlobalJunctionEditSetsATanksKForEveryPipe()
+        BuildTwoPressureModel()
+        Dim T As Integer = AddJunctionBetween(JunctionTypeEnum.TANK)
+        Dialogs.Answer(Of GlobalJctForm)(
+            Sub(f)
+                f.BTN_OpenSpecWindow.PerformClick()
+                With f.GRD_SpecificJctChanges
+                    For Row As Integer = 0 To .Rows - 1
+                        If .TextMatrix(Row, 3) = "K Factor Data" Then .Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpChecked, Row, 1) = C1.Win.C1FlexGrid.Classic.CellCheckedSettings.flexChecked
+                    Next
+                End With
+                f.BTN_Select_All.PerformClick()
+                f.BTN_ApplyChanges.PerformClick()
+                f.BTN_OK.PerformClick()
+            End Sub)
+        Dialogs.Answer(Of TankForm)(
+            Sub(f)
+                For Each Cell As String() In {New String() {"2", "4"}, New String() {"3", "2"}}
+                    f.GRD_PipeData.StartEditing(1, CInt(Cell(0)))
+                    f.GRD_PipeData.EditText = Cell(1)
+                    f.GRD_PipeData.FinishEditing(True)
+                Next
+                f.BTN_OK.PerformClick()
+            End Sub)
+        FORMMenus.TB_EDIT_GLOBALJCTRESERVOIR.PerformClick()
+        Assert.Equal({"Changes completed."}, Dialogs.Messages)
+        Assert.Equal(2, JctObj(T).NumberOfPipes)
+        For Pipe As Integer = 1 To 2
+            Assert.Equal(4.0!, JctObj(T).JTank.K_In(Pipe))
+            Assert.Equal(2.0!, JctObj(T).JTank.K_Out(Pipe))
+        Next
+    End Sub
+
     ' The Periodic Pressure box on the periodic frame's caption locks the frame's entries when
     ' cleared and frees them when checked (it starts checked).
     <Fact>
