@@ -469,6 +469,13 @@ Partial Module UNITS
     Else
       Dim UnitsIndex As Integer = GetUnitIndex(FamilyType, LocalUnits)
 
+      ' GetUnitIndex gives 0 for units found but disabled: their own index is looked up by name.
+      If UnitsIndex = 0 Then
+        For UnitsIndex = 1 To UnitFamily(FamilyType).NumUnits
+          If UnitFamily(FamilyType).UnitType(UnitsIndex).Name = LocalUnits Then Exit For
+        Next UnitsIndex
+      End If
+
       If UnitsIndex <= 0 Then
         Flag = -1
       Else
