@@ -419,9 +419,11 @@ Partial Friend Class CurveFitConfigurationForm
         PNL_SolidProps.Visible = False
         PNL_RefDensity.Visible = False
         TAB_PumpData.Text = "Fluid &Data"
-        ' The fluid constants and the reference enthalpy, which CheckFluidPropsComplete requires.
+        ' The fluid constants and the reference enthalpy, which CheckFluidPropsComplete requires,
+        ' and the pressures of the density table columns.
         FRM_Constants.Visible = True
         FRM_Enthalpy.Visible = True
+        FRM_DensityPressures.Visible = True
         GRD_Data.FrozenRows = 2
         ' Every data-row loop in this form starts at FirstDataRowOffset + 1. This has to be set
         ' from the frozen rows before any rows are read or written.

@@ -188,6 +188,74 @@ Public Class DatabaseImportTests
         Assert.InRange(PipeResults(1).Mdot, 0.22769 * 0.999, 0.22769 * 1.001)
     End Sub
 
+    ' Database, Fluid, Add New Fluid: the gas of FluidTests.DensityTableStateModelIsSolvedWithItsTable
+    ' (density 0.0850 lbm/ft3 at 14.7 psia and 0.1200 at 20 psia at 68 deg. F, slopes -0.000161 and
+    ' -0.000227 per deg. F, molecular weight 28.9647) typed as a user would: the density table
+    ' columns at 0, 68 and 150 deg. F with their pressures on the Enthalpy Data tab, viscosity
+    ' 0.018133 centipoise (1.2185E-5 lbm/ft-s), cp 0.24 Btu/lbm-R. Picked in System Properties with
+    ' the Table state model: hand 0.19192 lbm/s (as an ideal gas 0.17729).
+    <Fact>
+    Public Sub AddedFluidsDensityTableIsSolvedWithTheTableStateModel()
+        Dim Shown As Boolean
+        BuildTwoPressureModel(20, 68, 50, 0.1)
+        Dialogs.Answer(Of FluidEditListForm)(Sub(f)
+                                                 f.BTN_AddFluid.PerformClick()
+                                                 f.BTN_Close.PerformClick()
+                                             End Sub)
+        Dialogs.Answer(Of CurveFitConfigurationForm)(
+            Sub(f)
+                f.TXT_Name.Text = "Table Gas"
+                f.TXT_MinTemp.Text = "0"
+                f.TXT_MaxTemp.Text = "150"
+                f.GRD_Data.StartEditing(2, 3)
+                Dim Units As ComboBox = CType(f.GRD_Data.Editor, ComboBox)
+                Units.SelectedIndex = Units.FindStringExact("centipoise")
+                Units.DroppedDown = False
+                ' Columns 18 and 19 are the first two density table columns (Rho @ P1, P2).
+                For Each Row As String() In {New String() {"3", "0", "0.095948", "0.135436"}, New String() {"4", "68", "0.085", "0.12"}, New String() {"5", "150", "0.071798", "0.101386"}}
+                    For Each Cell As String() In {New String() {"1", Row(1)}, New String() {"3", "0.018133"}, New String() {"4", "0.24"}, New String() {"18", Row(2)}, New String() {"19", Row(3)}}
+                        f.GRD_Data.StartEditing(CInt(Row(0)), CInt(Cell(0)))
+                        f.GRD_Data.EditText = Cell(1)
+                        f.GRD_Data.FinishEditing(True)
+                    Next
+                Next
+                f.BTN_PerformCurveFit.PerformClick()
+                f.TAB_Data.SelectedTab = f.TAB_EnthalpyData
+                Shown = f.GRD_PressDensity.Visible And f.CMB_PressDensityUnits.Visible
+                For Each Cell As Object() In {New Object() {f.GRD_PressDensity, 1, "14.7"}, New Object() {f.GRD_PressDensity, 2, "20"}, New Object() {f.GRD_FluidConstants, 1, "28.9647"}}
+                    Cell(0).StartEditing(CInt(Cell(1)), 1)
+                    Cell(0).EditText = Cell(2)
+                    Cell(0).FinishEditing(True)
+                Next
+                f.TXT_RefTemp.Text = "77"
+                f.TXT_RefEnthalpy.Text = "0"
+                f.BTN_OK.PerformClick()
+                If f.Visible Then f.BTN_Cancel.PerformClick()
+            End Sub)
+        FORMMDI.MNU_DatabaseFluid()
+        Assert.True(Shown)
+        Assert.Empty(Dialogs.Messages)
+        Dialogs.Answer(Of SystemPropertiesForm_Arrow)(
+            Sub(frm)
+                frm.OPT_Database_RENVEVIAStandard.Checked = True
+                For Each Item As ListViewItem In frm.LVW_AvailableFluids.Items
+                    Item.Selected = (Item.Text = "Table Gas")
+                Next
+                frm.BTN_Add.PerformClick()
+                frm.CMB_EquationOfState.SelectedIndex = frm.CMB_EquationOfState.AFTListGetIndex(StateModelEnum.StateModelTable)
+                frm.BTN_OK.PerformClick()
+            End Sub)
+        Dialogs.AnswerMessage(DialogResult.Yes)
+        Dialogs.AnswerMessage(DialogResult.Yes)
+        FORMMDI.MNU_AnalysisFluid()
+        Assert.Equal(StateModelEnum.StateModelTable, SystemData.StateModel)
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(PipeResults(1).Mdot, 0.19192 * 0.999, 0.19192 * 1.001)
+    End Sub
+
     <Fact>
     Public Sub EpanetImportPlacesTheNetwork()
         Dim Inp As String = TempFile("Small.inp")
