@@ -959,7 +959,8 @@ Friend Class CJctBranch
     ''' Copies the user inputs to the solver values at the start of a run.
     ''' </summary>
     Public Sub SetupInitialSolverData(ByRef SolverType As analysisTypeEnum)
-        BoundaryFlowSolver = BoundaryFlow
+        'the source (+) or sink (-) flow in lbm/sec
+        BoundaryFlowSolver = If(UnitsExist(BoundaryFlowUnits), BoundaryFlow * Convert_To_lbm_s(BoundaryFlowUnits), 0)
     End Sub
 
     Public Sub SetupTransientData(Optional ByRef ClearMessagesFlag As Boolean = True)

@@ -177,8 +177,8 @@ Module SolveMod
     Private JctNodeIn() As Integer
     Private JctNodeOut() As Integer
     Private JctNodeExit() As Integer 'fixed node of the known pressure a junction discharges to (ExitBoundary)
-    Private TeeLegNode(,) As Integer 'tee or wye, pipe 1 to 3 (a branch with a K, each pipe): the node at that pipe's end
-    Private TeeLegElem(,) As Integer 'tee or wye, pipe 1 to 3 (a branch with a K, each pipe): the leg element from that node
+    Private TeeLegNode(,) As Integer 'tee or wye, pipe 1 to 3 (a branch, assigned pressure, tank or spray with a K, each pipe): the node at that pipe's end
+    Private TeeLegElem(,) As Integer 'tee or wye, pipe 1 to 3 (a branch, assigned pressure, tank or spray with a K, each pipe): the leg element from that node
 
     Private NumElems As Integer
     Private ElemKind() As Integer '1 = pipe, 2 = junction loss, 3 = pump or compressor, 4 = control valve, 5 = relief valve, 6 = tee or wye leg
@@ -751,6 +751,12 @@ Module SolveMod
                         End If
                         NodeFlowInT(n) = .TemperatureSolver
                     End With
+                Case JunctionTypeEnum.BRANCH
+                    'source (+) or sink (-) flow, at its source temperature
+                    With JctObj(j).JBranch
+                        NodeFlowIn(n) = .BoundaryFlowSolver
+                        If .BoundaryTempEnthFlag = 0 And UnitsExist(.BoundaryTemperatureUnits) Then NodeFlowInT(n) = ConvertTemperature(.BoundaryTemperature, .BoundaryTemperatureUnits, "deg. R")
+                    End With
             End Select
             If NodeFixed(n) Then
                 NumFixed += 1
@@ -811,7 +817,7 @@ Module SolveMod
             End If
         Next j
 
-        'the loss or relief valve of a junction discharging to a known pressure, and tee or wye legs
+        'the loss or relief valve of a junction discharging to a known pressure
         For j = 1 To MaxJctIndex
             If JctObj(j) Is Nothing Then Continue For
             If JctNodeExit(j) > 0 Then
@@ -823,8 +829,10 @@ Module SolveMod
                 ElemK(NumElems) = JunctionLossK(j, IsLaw)
                 ElemLaw(NumElems) = IsLaw
                 ElemArea(NumElems) = JctLossArea(j)
-            ElseIf (JctObj(j).JctType = JunctionTypeEnum.TEE_AND_WYE AndAlso JctObj(j).NumberOfPipes = 3 AndAlso JctObj(j).JTeeWye.LossType = 1) Or (JctObj(j).JctType = JunctionTypeEnum.BRANCH AndAlso Enumerable.Range(1, JctObj(j).NumberOfPipes).Any(Function(i) JctObj(j).JBranch.K_In(i) > 0 Or JctObj(j).JBranch.K_Out(i) > 0)) Then
-                If NodeFixed(JctNodeIn(j)) Or JctObj(j).SpecialConditionSolver > 0 Then Continue For
+            End If
+            'tee or wye legs, and the legs of the pipes of a branch, assigned pressure, tank or spray with a K
+            If (JctObj(j).JctType = JunctionTypeEnum.TEE_AND_WYE AndAlso JctObj(j).NumberOfPipes = 3 AndAlso JctObj(j).JTeeWye.LossType = 1) Or ((JctObj(j).JctType = JunctionTypeEnum.BRANCH Or JctObj(j).JctType = JunctionTypeEnum.PRESSURE_KNOWN Or JctObj(j).JctType = JunctionTypeEnum.TANK Or JctObj(j).JctType = JunctionTypeEnum.SPRAY) AndAlso Enumerable.Range(1, JctObj(j).NumberOfPipes).Any(Function(i) JctObj(j).SpecificJunctionType.K_In(i) > 0 Or JctObj(j).SpecificJunctionType.K_Out(i) > 0)) Then
+                If JctObj(j).SpecialConditionSolver > 0 Then Continue For
                 For Leg As Integer = 1 To JctObj(j).NumberOfPipes
                     NumNodes += 1
                     TeeLegNode(j, Leg) = NumNodes
@@ -1374,7 +1382,7 @@ Module SolveMod
     Private Function ReliefValveFlow(ByVal e As Integer, ByVal Pa As Double, ByVal Pb As Double, ByVal MOpen As Double) As Double
         Dim MSet As Double
         With JctObj(ElemObj(e)).JReliefValve
-            If Not .UseRemoteSensing And IsUnitsInFamily(11, .CrackPressureUnits) Then Pa -= Pb
+            If Not .UseRemoteSensing And Not .Balanced And IsUnitsInFamily(11, .CrackPressureUnits) Then Pa -= Pb
             MSet = CV_CONDUCTANCE * (Pa - .CrackPressureSolver)
         End With
         ElemState(e) = If(MSet < 0, 0, If(MOpen < MSet And ElemHeld(e) > 0, 2, 1))
@@ -1387,9 +1395,10 @@ Module SolveMod
     ''' Losses of the legs of every tee or wye with the detailed model from the last flows of its
     ''' pipes: the common leg (the largest flow, in or out alone) has none, each other leg the drop
     ''' K dP_c of TeeLegK (dP_c the dynamic pressure of the common leg at the junction's density),
-    ''' toward the junction for a leg flowing in and away from it for a leg flowing out. A branch
-    ''' with a K (its grid's K_Out for flow out of a pipe, K_In for flow into it) gives each of its
-    ''' pipes' legs the drop K of that pipe's own dynamic pressure at the junction's density.
+    ''' toward the junction for a leg flowing in and away from it for a leg flowing out. A branch,
+    ''' assigned pressure, tank or spray with a K (its grid's K_Out for flow out of a pipe, K_In for
+    ''' flow into it) gives each of its pipes' legs the drop K of that pipe's own dynamic pressure
+    ''' at the junction's density.
     ''' </summary>
     Private Sub UpdateTeeLosses()
         Dim j, k, c, o, p As Integer
@@ -1397,14 +1406,14 @@ Module SolveMod
 
         For j = 1 To MaxJctIndex
             If JctObj(j) Is Nothing OrElse TeeLegNode(j, 1) = 0 Then Continue For
-            If JctObj(j).JctType = JunctionTypeEnum.BRANCH Then
+            If JctObj(j).JctType <> JunctionTypeEnum.TEE_AND_WYE Then
                 'each pipe end its own K of its own dynamic pressure: K_Out flowing out of the pipe, K_In into it
                 Rho = JctInletDensity(j, NodeP(JctNodeIn(j)))
                 For k = 1 To JctObj(j).NumberOfPipes
                     p = JctObj(j).PipeIndex(k)
                     M(1) = 0
                     If PipeElem(p) > 0 Then M(1) = If(PipeObj(p).DownstreamJctIndex = j, 1, -1) * ElemMdot(PipeElem(p))
-                    ElemOffset(TeeLegElem(j, k)) = Math.Sign(M(1)) * If(M(1) > 0, JctObj(j).JBranch.K_Out(k), JctObj(j).JBranch.K_In(k)) * M(1) * M(1) / (2 * Rho * ElemArea(TeeLegElem(j, k)) ^ 2 * GC) / 144
+                    ElemOffset(TeeLegElem(j, k)) = Math.Sign(M(1)) * If(M(1) > 0, JctObj(j).SpecificJunctionType.K_Out(k), JctObj(j).SpecificJunctionType.K_In(k)) * M(1) * M(1) / (2 * Rho * ElemArea(TeeLegElem(j, k)) ^ 2 * GC) / 144
                 Next k
                 Continue For
             End If

@@ -201,6 +201,46 @@ Public Class SolverTests
         Assert.InRange(PipeResults(1).PStag2 - PipeResults(2).PStag1, 0.6329 * 0.998, 0.6329 * 1.002)
     End Sub
 
+    ' Assigned pressure J1 (20 psia) and K 5 in its grid for the flow into pipe 1 (K - Flow into
+    ' pipe), one 50 ft pipe to 14.7 psia: the pipe's entrance takes K (mdot/A)^2 / (2 rho gc) at
+    ' J1's density 0.10229 lbm/ft3. Hand: mdot = 0.14094 lbm/s (Re 147270, f 0.01662; no loss
+    ' 0.17729), the pipe starts at 20 - 5 x 0.3397 = 18.3015 psia.
+    <Fact>
+    Public Sub AssignedPressureEntranceKFromItsGridTakesItsLoss()
+        BuildTwoPressureModel(20, 68, 50, 0.1)
+        SetInWindow(Of PressureJctForm)(JctIndexFromTag(1), Sub(f)
+                                                                f.GRD_PipeData.TextMatrix(1, 2) = "5"
+                                                                f.BTN_OK.PerformClick()
+                                                            End Sub)
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(PipeResults(1).Mdot, 0.14094 * 0.999, 0.14094 * 1.001)
+        Assert.InRange(PipeResults(1).PStag1, 18.3015 - 0.002, 18.3015 + 0.002)
+    End Sub
+
+    ' Branch, sink flow -1.2 lbm/min (0.02 lbm/s) set in its window: it leaves the branch, so pipe
+    ' 2 carries pipe 1's flow less 0.02 lbm/s. Hand: branch at 17.1653 psia, pipe 1 0.13295 and
+    ' pipe 2 0.11295 lbm/s (with no sink both 0.12328).
+    <Fact>
+    Public Sub BranchSinkFlowFromItsWindowLeavesTheBranch()
+        Dim j As Integer = BuildJunctionModel(JunctionTypeEnum.BRANCH, 1)
+        SetInWindow(Of BranchForm)(j, Sub(f)
+                                          f.CHK_ImposedFlow.CheckState = CheckState.Checked
+                                          f.TXT_Flow.Text = "-1.2"
+                                          Change_ComboBox_ListIndex(f.CMB_FlowUnits, "lbm/min", False, False, False)
+                                          f.BTN_OK.PerformClick()
+                                      End Sub)
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(PipeResults(1).Mdot, 0.13295 * 0.999, 0.13295 * 1.001)
+        Assert.InRange(PipeResults(1).Mdot - PipeResults(2).Mdot, 0.02 * 0.999, 0.02 * 1.001)
+        Assert.InRange(JctResults(j).PStagIn, 17.1653 - 0.002, 17.1653 + 0.002)
+    End Sub
+
     ' Internal relief valve, K 5 (LossType 1), set 15 psia: open, its inlet at 18.108 psia is above
     ' the set pressure, so it takes the K 5 loss, 0.10843 lbm/s. Set 25 psia: closed, no flow, the
     ' inlet side at 20 and the outlet side at 14.7 psia. (The relief valve window's pages hold no
@@ -246,6 +286,7 @@ Public Class SolverTests
             .CrackPressureType = 1
             .CrackPressure = 2
             .CrackPressureUnits = "psid"
+            .Balanced = False
         End With
         SetModelStatus(False, True, False)
 
@@ -261,6 +302,30 @@ Public Class SolverTests
         Assert.True(SolverConverged, SolverMessage)
         Assert.InRange(PipeResults(1).Mdot, -0.0000000001, 0.0000000001)
         Assert.InRange(JctResults(j).PStagIn, 19.999, 20.001)
+    End Sub
+
+    ' Internal relief valve, K 5, balanced, set 131.0 kPa (19 psia; kPa is also a pressure
+    ' difference unit) in its window: the set pressure is absolute, so it opens to hold 19 psia at
+    ' its inlet (fully open its inlet would be at 18.108). Hand: pipe 1 from 20 to 19 psia carries
+    ' 0.077433 lbm/s (Re 80910, f 0.01881).
+    <Fact>
+    Public Sub BalancedReliefValveSetInKPaHoldsThatPressure()
+        Dim j As Integer = BuildJunctionModel(JunctionTypeEnum.RELIEF_VALVE, 1)
+        SetInWindow(Of ReliefValveForm)(j, Sub(f)
+                                               f.OPT_ValveType_Internal.Checked = True
+                                               f.OPT_Loss_KConstant.Checked = True
+                                               f.TXT_Loss.Text = "5"
+                                               f.CHK_ConstantBackpressure.Checked = True
+                                               Change_ComboBox_ListIndex(f.CMB_PressureUnits, "kPa", False, False, False)
+                                               f.TXT_Pressure.Text = "131.0004"
+                                               f.BTN_OK.PerformClick()
+                                           End Sub)
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(PipeResults(1).Mdot, 0.077433 * 0.999, 0.077433 * 1.001)
+        Assert.InRange(JctResults(j).PStagIn, 18.999, 19.001)
     End Sub
 
     ' Sharp-edged orifice whose flow area (half the pipe's) is typed last, after the K factor
