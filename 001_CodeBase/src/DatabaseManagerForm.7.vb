@@ -6,25 +6,38 @@ Partial Friend Class DatabaseManagerForm
 
 #Region "Connections"
 	''' <summary>
-	''' Connects the engineering database selected in the available tree to the current model.
+	''' Connects the engineering or cost database selected in the available tree to the current
+	''' model. A cost database is connected under its parent engineering database when the model
+	''' uses that one, as AddCostDB connects it.
 	''' </summary>
 	Private Sub BTN_AddConnection_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_AddConnection.Click
 		If TVW_AvailableDB.SelectedNode Is Nothing Then Exit Sub
-		Dim Index As Integer = CInteger(CStr(TVW_AvailableDB.SelectedNode.Tag), False)
-		If Index < 1 Or Index > NumEngDBs Then Exit Sub
+		' A node's Tag indexes its own list; GetAvailableIndex tells an engineering database
+		' (positive) from a cost database (its index negated).
+		Dim Index As Integer = GetAvailableIndex(TVW_AvailableDB.SelectedNode.Text)
+		If Index = 0 Then Exit Sub
+		Dim DBFilename As String = If(Index > 0, EngDBFilename(Index), CostDBFilename(-Index))
 
 		' A database already connected is not connected twice.
 		For i As Integer = 1 To COMPDATA.NumDatabases
-			If ToUpperAFT(COMPDATA.DatabaseObj(i).FileName) = ToUpperAFT(EngDBFilename(Index)) Then
+			If ToUpperAFT(COMPDATA.DatabaseObj(i).FileName) = ToUpperAFT(DBFilename) Then
 				MsgBox("This database is already connected.", MsgBoxStyle.Exclamation, AFTAppName)
 				Exit Sub
 			End If
 		Next i
 
 		' Connection information: no field settings, the description, the category, the source
-		' type and no parent database.
-		Dim DBInfoString As String = "0," & EngDBDescription(Index) & "," & ToSTR(CDatabaseObject.dbcategoryEnum.dbcategoryEngineering) & "," & ToSTR(EngDBSourceType(Index)) & ",None"
-		SetNewConnectedDB(DBInfoString, EngDBFilename(Index))
+		' type and the parent database: none for an engineering database; for a cost database its
+		' description, no file name field, then its file name.
+		Dim DBInfoString As String
+		If Index > 0 Then
+			DBInfoString = "0," & EngDBDescription(Index) & "," & ToSTR(CDatabaseObject.dbcategoryEnum.dbcategoryEngineering) & "," & ToSTR(EngDBSourceType(Index)) & ",None"
+		Else
+			Index = -Index
+			If GetDBIndex(CostDBEngLinkDesc(Index)) = 0 Then Exit Sub
+			DBInfoString = "0," & CostDBDescription(Index) & "," & ToSTR(CostDBType(Index)) & "," & ToSTR(CostDBSourceType(Index)) & "," & CostDBEngLinkDesc(Index) & ",None," & CostDBEngLinkFilename(Index)
+		End If
+		SetNewConnectedDB(DBInfoString, DBFilename)
 		DataChangedFlag = True
 	End Sub
 #End Region

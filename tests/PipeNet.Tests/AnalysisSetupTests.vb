@@ -43,10 +43,10 @@ Public Class AnalysisSetupTests
         Assert.Contains("Junction J2", Objects)
     End Sub
 
-    ' A cost database connected in the Database Manager gives pipe 1 (first material, size and type,
-    ' 1000 ft) a material cost of 3 dollars a foot and J1 (saved as component "Supply") 100
-    ' dollars an item; the Cost Application Manager sets their material multipliers to 50 and 200
-    ' percent: 0.5 x 3 x 1000 + 2 x 100 = 1700 dollars.
+    ' A cost database connected with the Database Manager's Add Connection gives pipe 1 (first
+    ' material, size and type, 1000 ft) a material cost of 3 dollars a foot and J1 (saved as
+    ' component "Supply") 100 dollars an item; the Cost Application Manager sets their material
+    ' multipliers to 50 and 200 percent: 0.5 x 3 x 1000 + 2 x 100 = 1700 dollars.
     <Fact>
     Public Sub CostMultiplierAppliedInTheManagerReachesTheCostReport()
         BuildTwoPressureModel()
@@ -69,13 +69,20 @@ Public Class AnalysisSetupTests
             "COSTITEM=10010310,0,3,-9999,-9999,1,0,Pipe,None,None,None,None,feet,None,None,None",
             "[COMPONENT COST DATA]", "COSTGROUP=1,4," & JunctionTypeText(4) & ChrW(21) & "Supply",
             "COSTITEM=10010110,0,100,-9999,-9999,0,1,Supply,None,None,None,None,None,None,None,None"})
+        ' Listed as available for the local user database, as the cost database window lists one it
+        ' saves; with costs calculated the Database Manager shows it, and Add Connection connects it.
+        Dim Cost As CDatabaseObject.dbcategoryEnum = CDatabaseObject.dbcategoryEnum.dbcategoryCost
+        AddFilesToDatabaseLib(1, {"", CostFile}, {"", "My Costs"}, {Cost, Cost}, {"", COMPDATA.DatabaseObj(2).FileName}, {"", COMPDATA.DatabaseObj(2).Description})
+        FORMMDI.MNU_Analysis_CostCalc(optlevelEnum.optlevelCostReportOnly)
         Dialogs.Answer(Of DatabaseManagerForm)(
             Sub(frm)
-                frm.GetType().GetMethod("SetNewConnectedDB", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm, {"0,My Costs,2,2," & COMPDATA.DatabaseObj(2).Description, CostFile})
+                Dim Node As TreeNode = frm.TVW_AvailableDB.Nodes.Find(CostFile, True)(0)
+                frm.TVW_AvailableDB.SelectedNode = Node
+                GetType(TreeView).GetMethod("OnNodeMouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm.TVW_AvailableDB, {New TreeNodeMouseClickEventArgs(Node, MouseButtons.Left, 1, 0, 0)})
+                frm.BTN_AddConnection.PerformClick()
                 frm.BTN_Close.PerformClick()
             End Sub)
         FORMMDI.MNU_DatabaseManager()
-        FORMMDI.MNU_Analysis_CostCalc(optlevelEnum.optlevelCostReportOnly)
         Dialogs.Answer(Of OptimizationControlForm)(Sub(frm) frm.BTN_OK.PerformClick())
         FORMMDI.MNU_AnalysisOptimization()
         CostSettings.CostLevel = 2
