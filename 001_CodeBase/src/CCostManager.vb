@@ -221,12 +221,12 @@ Friend Class CCostManager
     ''' </summary>
     Public Function AddJctCost(ByVal FileName As String, ByVal RefersToType As Integer, ByVal RefersToName As String, ByVal Name As String, ByVal CostID As Integer,
                                ByVal MaterialName As String, ByVal MaterialSize As String, ByVal MaterialType As String, ByVal MonetaryUnits As String,
-                               ByVal DependentUnits As String, ByVal CostPer As Integer, ByVal TableUsage As Integer, ByVal CostValue As Single,
+                               ByVal DependentUnits As String, ByVal Dependent2Units As String, ByVal TableUsage As Integer, ByVal CostValue As Single,
                                ByVal SizeScaleTable As String, ByVal TimeScaleTable As String) As Integer
         ' The reference starts with the junction type's name ("Pump, name (configuration)").
         Dim GroupIndex As Integer = GetOrAddGroup(CCostGroup.refertypeEnum.refersJunctionCosts, RefersToName, FileName,
                                                   COMPDATA.GetJctTypeFromName(GetFieldFromReference(1, RefersToName, sepTypeEnum.SepTypeComma)))
-        Return AddItemToGroup(GroupIndex, NewCostItem(FileName, Name, CostID, MaterialName, MaterialSize, MaterialType, MonetaryUnits, DependentUnits, "None",
+        Return AddItemToGroup(GroupIndex, NewCostItem(FileName, Name, CostID, MaterialName, MaterialSize, MaterialType, MonetaryUnits, DependentUnits, Dependent2Units,
                                                       TableUsage, CostValue, SizeScaleTable, TimeScaleTable))
     End Function
 

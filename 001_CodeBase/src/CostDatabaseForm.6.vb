@@ -588,11 +588,11 @@ EndCheckGridData:
 
                     ' Get the grid row with a cost value
                     TableIndex = GetTableUsageFromText(.TextMatrix(6, i))
-                    ' Row 6 decides which row holds the value: row 7 for cost and multiplier
-                    ' tables, row 11 for time tables. Despite its name, CostArrayColumnNumber is a
-                    ' row index.
+                    ' Row 6 decides which row holds the value: row 7 for no table and for cost
+                    ' and multiplier tables, row 11 for time tables. Despite its name,
+                    ' CostArrayColumnNumber is a row index.
                     Select Case TableIndex
-                        Case tableUsageEnum.tableUsageCost, tableUsageEnum.tableUsageMultiplier
+                        Case tableUsageEnum.tableUsageNone, tableUsageEnum.tableUsageCost, tableUsageEnum.tableUsageMultiplier
                             CostArrayColumnNumber = 7
                         Case tableUsageEnum.tableUsageTime
                             CostArrayColumnNumber = 11

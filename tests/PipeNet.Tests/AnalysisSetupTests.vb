@@ -110,6 +110,55 @@ Public Class AnalysisSetupTests
         Assert.Equal("Total of All Model Costs = 1,700  U.S. Dollars", FORMOutput.LST_GeneralOutput.Items.Cast(Of Object).Last().ToString())
     End Sub
 
+    ' J1, saved as component "Supply" in the local user database, gets a cost of 450 dollars an
+    ' item typed in the Cost Database window (New for that database, the junction, New junction
+    ' cost, no table), which Save makes available and connected; with the material cost
+    ' calculated, the cost report totals 450 dollars.
+    <Fact>
+    Public Sub JunctionCostTypedInTheCostDatabaseWindowReachesTheCostReport()
+        BuildTwoPressureModel()
+        Dim J As Integer = JctIndexFromTag(1)
+        SelectObjectGraphics(J)
+        Dialogs.Answer(Of DataAddForm)(Sub(f)
+                                           f.TXT_Name.Text = "Supply"
+                                           f.BTN_OK.PerformClick()
+                                       End Sub)
+        FORMMDI.MNU_DatabaseAdd()
+        Dialogs.Answer(Of CostDatabaseForm)(
+            Sub(frm)
+                frm.BTN_New.PerformClick()
+                frm.TAB_Specs.SelectedTab = frm.TAB_Junctions
+                frm.TVW_Junctions.SelectedNode = frm.TVW_Junctions.Nodes.Find("C1", True)(0)
+                frm.BTN_NewJctCost.PerformClick()
+                frm.GRD_JctCosts.StartEditing(7, 1)
+                frm.GRD_JctCosts.EditText = "450"
+                GetType(C1.Win.C1FlexGrid.C1FlexGridBase).GetMethod("FinishEdit", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm.GRD_JctCosts, {True})
+                frm.TXT_Description.Text = "Junction Costs"
+                frm.BTN_Save.PerformClick()
+                frm.BTN_Close.PerformClick()
+            End Sub)
+        Dialogs.Answer(Of DatabaseSelectionForm)(Sub(frm)
+                                                     frm.LST_Databases.SelectedIndex = frm.LST_Databases.FindStringExact(COMPDATA.DatabaseObj(2).Description)
+                                                     frm.BTN_Select.PerformClick()
+                                                 End Sub)
+        Dialogs.AnswerFile(TempFile("Junction Costs.cst"))
+        Dialogs.AnswerMessage(DialogResult.Yes)
+        FORMMDI.MNU_DatabaseCostDatabaseCreate()
+        Assert.Equal("Do you want to make this cost database available and connected? (This can also be done using the Database Manager)", Assert.Single(Dialogs.Messages))
+        Dialogs.Messages.Clear()
+        FORMMDI.MNU_Analysis_CostCalc(optlevelEnum.optlevelCostReportOnly)
+        Dialogs.Answer(Of OptimizationControlForm)(Sub(frm)
+                                                       frm.OPT_Optimize_CalculateCosts.Checked = True
+                                                       frm.LST_Objectives.SetItemChecked(0, True) ' Material
+                                                       frm.BTN_OK.PerformClick()
+                                                   End Sub)
+        FORMMDI.MNU_AnalysisOptimization()
+        JctObj(J).JPresKnown.OptimizeFlag = optlevelEnum.optlevelCostReportOnly
+        FORMMDI.MNU_AnalysisRun()
+        Assert.Empty(Dialogs.Messages)
+        Assert.Equal("Total of All Model Costs = 450  U.S. Dollars", FORMOutput.LST_GeneralOutput.Items.Cast(Of Object).Last().ToString())
+    End Sub
+
     ' Air at 68 deg. F from J1 through pipe 1 (800 ft), a branch J2 and pipe 2 (384 ft) into J3,
     ' both pipes 0.05 ft across. Goal seek with the pressures of J1 and J3 as variables: pipe 1
     ' carries 5E-4 lbm/sec and pipe 2's inlet static pressure is 14.9 psia. The laminar isothermal
