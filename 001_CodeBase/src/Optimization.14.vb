@@ -116,8 +116,9 @@ Partial Module Optimization
                 .DependentUnits = CostSettings.EnergyCostPerUnits
                 .Dependent2Units = "None"
                 ' The entered value is stored in US dollars. For example, a value of 2 with a
-                ' conversion factor of 1.5 gives 3.
-                .CostValue = CostSettings.EnergyCostValue * Convert_To_USDollars(CostSettings.EnergyCostUnits)
+                ' conversion factor of 1.5 gives 3. Units never set ("None": no energy cost was
+                ' entered) leave it 0.
+                If UnitsExist(CostSettings.EnergyCostUnits) Then .CostValue = CostSettings.EnergyCostValue * Convert_To_USDollars(CostSettings.EnergyCostUnits)
                 .MaterialName = "None"
                 .MaterialSize = "None"
                 .MaterialType = "None"

@@ -670,22 +670,26 @@ Partial Module Optimization
     ''' <summary>
     ''' The cost of one type that the last cost calculation stored in a pipe (its own cost, or with
     ''' CompType objtypeAddLoss its fittings' cost) or a junction. ResultIndex 0 is the current
-    ''' result, the only one kept.
+    ''' result, the only one kept. The "no value" flag of an object whose cost is not counted
+    ''' gives 0, so that it adds nothing to the report's sums.
     ''' </summary>
     Public Function GetObjCostValue(ByVal ResultIndex As Integer, ByVal ObjType As COMPDATA.objtypesEnum, ByVal ObjIndex As Integer,
                                     ByVal CostType As optobjCostTypeEnum, ByVal CompType As COMPDATA.objtypesEnum) As Double
+        Dim Value As Double = 0
         Select Case ObjType
             Case COMPDATA.objtypesEnum.objtypePipe
                 If ObjIndex < 1 Or ObjIndex > MaxPipeIndex Then Return 0
                 If CompType = COMPDATA.objtypesEnum.objtypeAddLoss Then
-                    Return PipeObj(ObjIndex).GetCostForType(CostType, COMPDATA.objtypesEnum.objtypeAddLoss)
+                    Value = PipeObj(ObjIndex).GetCostForType(CostType, COMPDATA.objtypesEnum.objtypeAddLoss)
+                Else
+                    Value = PipeObj(ObjIndex).GetCostForType(CostType, COMPDATA.objtypesEnum.objtypePipe)
                 End If
-                Return PipeObj(ObjIndex).GetCostForType(CostType, COMPDATA.objtypesEnum.objtypePipe)
             Case COMPDATA.objtypesEnum.objtypeJct
                 If ObjIndex < 1 Or ObjIndex > MaxJctIndex Then Return 0
-                Return JctObj(ObjIndex).GetCostForType(CostType)
+                Value = JctObj(ObjIndex).GetCostForType(CostType)
         End Select
-        Return 0
+        If Value < GetSpecialOutputFlags(0, True) Then Return 0
+        Return Value
     End Function
 
 End Module

@@ -129,57 +129,69 @@ Partial Module Optimization
     ''' <summary>
     ''' The cost of one type from the cost items of a pipe's unique pipe: items for the pipe itself
     ''' add to PipeCost, items for a fitting (RefersToType 5, the fitting's add loss ID in
-    ''' RefersToName) add to FittingCost once for each such fitting in the pipe.
+    ''' RefersToName) add to FittingCost once for each such fitting in the pipe. A pipe in sizing
+    ''' takes the unique pipes of its candidate set's sizes about its size, weighted as
+    ''' GetClosestDiscretePipe gives them (its size alone when it is one of them).
     ''' </summary>
     Private Sub PipeItemCosts(ByVal PipeIndex As Integer, ByVal CostType As optobjCostTypeEnum, ByVal CostTypeIndex As Integer, ByVal LifeHours As Single, ByVal RecordCostDBDesc As Boolean, ByRef PipeCost As Double, ByRef FittingCost As Double)
-        Dim UIndex As Integer = PipeObj(PipeIndex).UniquePipeIndex
-        Dim k, f, Count As Integer
+        Dim UIndex(4) As Integer
+        Dim Weight(4) As Single
+        Dim u, k, f, Count As Integer
         Dim Item As CCostItem
         Dim Length As Single = PipeObj(PipeIndex).LengthTotalFeet
         Dim Diameter As Single = CSng(PipeObj(PipeIndex).IDFeet(GlobalMod.diaChangeEnum.diaSolver))
-        Dim Mass As Single = PipeUnitMass(PipeIndex) * Length
+        Dim Mass As Single
         Dim Amount, SizeValue As Single
 
         PipeCost = 0
         FittingCost = 0
-        If UIndex < 1 Or UIndex > COMPDATA.UniquePipeSet.NumUniquePipes Then Exit Sub
+        If PipeObj(PipeIndex).OptimizeFlag >= 3 Then
+            GetClosestDiscretePipe(PipeIndex, Weight(1), Weight(2), UIndex(1), UIndex(2), Weight(3), Weight(4), UIndex(3), UIndex(4))
+        Else
+            UIndex(1) = PipeObj(PipeIndex).UniquePipeIndex
+            Weight(1) = 1
+        End If
 
-        With COMPDATA.UniquePipeSet.Item(UIndex)
-            For k = 1 To .NumCostItems
-                Item = .CostItem(k)
-                If Item Is Nothing OrElse Item.CostType <> CostType Then Continue For
-                Count = 1
-                If Item.RefersToType = 5 Then
-                    Count = 0
-                    With PipeObj(PipeIndex).AddLossObj
-                        For f = 1 To .NumAddLosses
-                            If ToSTR(.LossID(f)) = Trim(Item.RefersToName) Then Count = Count + Math.Max(.Quantity(f), 1)
-                        Next f
-                    End With
-                    If Count = 0 Then Continue For
-                End If
-                Select Case Item.CostPer
-                    Case costperEnum.costperLength : Amount = Length
-                    Case costperEnum.costperDiameter : Amount = Diameter
-                    Case costperEnum.costperWeight : Amount = Mass
-                    Case costperEnum.costperTime, costperEnum.costperTimeperItem : Amount = LifeHours
-                    Case costperEnum.costperTimeperLength : Amount = LifeHours * Length
-                    Case costperEnum.costperTimeperMass : Amount = LifeHours * Mass
-                    Case costperEnum.costperPower, costperEnum.costperEnergy : Amount = 0
-                    Case Else : Amount = 1
-                End Select
-                SizeValue = ScaleTableValue(Item, Diameter, 0, LifeHours)
-                With PipeObj(PipeIndex)
+        For u = 1 To 2
+            If UIndex(u) < 1 Or UIndex(u) > COMPDATA.UniquePipeSet.NumUniquePipes Or Weight(u) = 0 Then Continue For
+            With COMPDATA.UniquePipeSet.Item(UIndex(u))
+                Mass = .LbmMassPerFt * Length
+                For k = 1 To .NumCostItems
+                    Item = .CostItem(k)
+                    If Item Is Nothing OrElse Item.CostType <> CostType Then Continue For
+                    Count = 1
                     If Item.RefersToType = 5 Then
-                        FittingCost = FittingCost + Count * Item.CalcCostItemValue(Amount, SizeValue, .ServiceStart, .ServiceEnd, .ServiceUnits)
-                        If RecordCostDBDesc Then .AddLossCostTypeDBDesc(CostTypeIndex) = Item.CostDBDesc
-                    Else
-                        PipeCost = PipeCost + Item.CalcCostItemValue(Amount, SizeValue, .ServiceStart, .ServiceEnd, .ServiceUnits)
-                        If RecordCostDBDesc Then .CostTypeDBDesc(CostTypeIndex) = Item.CostDBDesc
+                        Count = 0
+                        With PipeObj(PipeIndex).AddLossObj
+                            For f = 1 To .NumAddLosses
+                                If ToSTR(.LossID(f)) = Trim(Item.RefersToName) Then Count = Count + Math.Max(.Quantity(f), 1)
+                            Next f
+                        End With
+                        If Count = 0 Then Continue For
                     End If
-                End With
-            Next k
-        End With
+                    Select Case Item.CostPer
+                        Case costperEnum.costperLength : Amount = Length
+                        Case costperEnum.costperDiameter : Amount = Diameter
+                        Case costperEnum.costperWeight : Amount = Mass
+                        Case costperEnum.costperTime, costperEnum.costperTimeperItem : Amount = LifeHours
+                        Case costperEnum.costperTimeperLength : Amount = LifeHours * Length
+                        Case costperEnum.costperTimeperMass : Amount = LifeHours * Mass
+                        Case costperEnum.costperPower, costperEnum.costperEnergy : Amount = 0
+                        Case Else : Amount = 1
+                    End Select
+                    SizeValue = ScaleTableValue(Item, Diameter, 0, LifeHours)
+                    With PipeObj(PipeIndex)
+                        If Item.RefersToType = 5 Then
+                            FittingCost = FittingCost + Weight(u) * Count * Item.CalcCostItemValue(Amount, SizeValue, .ServiceStart, .ServiceEnd, .ServiceUnits)
+                            If RecordCostDBDesc Then .AddLossCostTypeDBDesc(CostTypeIndex) = Item.CostDBDesc
+                        Else
+                            PipeCost = PipeCost + Weight(u) * Item.CalcCostItemValue(Amount, SizeValue, .ServiceStart, .ServiceEnd, .ServiceUnits)
+                            If RecordCostDBDesc Then .CostTypeDBDesc(CostTypeIndex) = Item.CostDBDesc
+                        End If
+                    End With
+                Next k
+            End With
+        Next u
     End Sub
 
     ''' <summary>

@@ -251,6 +251,15 @@ Module SolveMod
                     For p As Integer = 1 To MaxPipeIndex
                         PipeObj(p).UniquePipeIndex = COMPDATA.UniquePipeSet.AddPipe(PipeObj(p).Material, PipeObj(p).Size, PipeObj(p).MaterialType, PipeObj(p).Number, p)
                     Next p
+                    ' The sizes of each candidate set too (the set's index negated), for the costs
+                    ' of the sizes the sizing proposes.
+                    For r As Integer = 1 To NumberOfProjectPipeSizeRanges
+                        For s As Integer = 1 To PipeSizeRange(r).NumDiscreteSizes
+                            With PipeSizeRange(r).DiscreteSizeList(s)
+                                .UniquePipeIndex = COMPDATA.UniquePipeSet.AddPipe(PipeSizeRange(r).Material, .MSize, .MType, -r, 0)
+                            End With
+                        Next s
+                    Next r
                     If CostSettings.CostLevel > 0 Or OptimizationData.ObjectiveCategory <> optobjCategoryEnum.optobjCatEngineering Then
                         Call SetPipeCosts()
                         If SetAndCheckJctCosts(JctOutputOrder, RunType <> runsolverEnum.runsolverBatch) = -31 Then SolverError = SolverErrorEnum.CANCEL_SOLVER

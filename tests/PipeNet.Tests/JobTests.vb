@@ -144,6 +144,81 @@ Public Class JobTests
         Assert.Contains("Total Cost Of Items In Sizing (Initial Design) = 7.854  feet3", Lines)
     End Sub
 
+    ' Sizing for the least material cost, picked on the sizing panel's objective page: pipe 1
+    ' (1000 ft, steel 4 inch Schedule 40 at the start) takes one of the steel 1, 2 and 4 inch
+    ' Schedule 40 sizes, priced at 5, 12.5 and 30 dollars a foot by a cost database connected in
+    ' the Database Manager, and must carry 0.005 lbm/sec, which the 1 inch pipe does not (0.0026;
+    ' the 2 inch carries 0.0143). The starting design costs 30 x 1000 = 30,000 dollars, the sized
+    ' one 12.5 x 1000 = 12,500, the model's total.
+    <Fact>
+    Public Sub SizingForTheLeastMaterialCostReportsTheStartingAndSizedDesignsCosts()
+        BuildTwoPressureModel()
+        Dim Steel As CPipeMaterial = PipeMaterialList(1)
+        With PipeObj(1)
+            .Material = Steel.Name
+            .Size = Steel.PipeSize(3).Name
+            .MaterialType = Steel.PipeSize(3).PipeType(1).Name
+            .IDUnits = Steel.PipeSize(3).PipeType(1).IDUnits
+            .ID = Steel.PipeSize(3).PipeType(1).ID
+        End With
+        ' The file as the cost database window saves it (RefersToName's commas as character 21).
+        Dim CostFile As String = TempFile("Size Costs.cst")
+        Dim Lines As New List(Of String) From {"Size Costs", "", "[GENERAL]", "DatabaseType=2", "MonetaryUnits=U.S. Dollars", "[PIPE COST DATA]"}
+        For s As Integer = 1 To 3
+            Lines.Add("COSTGROUP=2,0," & String.Join(ChrW(21), Steel.Name, Steel.PipeSize(s).Name, "all types"))
+            Lines.Add("COSTITEM=10010301,0," & {"5", "12.5", "30"}(s - 1) & ",-9999,-9999,0,0,,None,None,None,U.S. Dollars,feet,NA,None,None")
+        Next
+        IO.File.WriteAllLines(CostFile, Lines)
+        Dim Cost As CDatabaseObject.dbcategoryEnum = CDatabaseObject.dbcategoryEnum.dbcategoryCost
+        AddFilesToDatabaseLib(1, {"", CostFile}, {"", "Size Costs"}, {Cost, Cost}, {"", COMPDATA.DatabaseObj(1).FileName}, {"", COMPDATA.DatabaseObj(1).Description})
+        FORMMDI.MNU_Analysis_CostCalc(optlevelEnum.optlevelCostReportOnly)
+        Dialogs.Answer(Of DatabaseManagerForm)(
+            Sub(frm)
+                Dim Node As TreeNode = frm.TVW_AvailableDB.Nodes.Find(CostFile, True)(0)
+                frm.TVW_AvailableDB.SelectedNode = Node
+                GetType(TreeView).GetMethod("OnNodeMouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm.TVW_AvailableDB, {New TreeNodeMouseClickEventArgs(Node, MouseButtons.Left, 1, 0, 0)})
+                frm.BTN_AddConnection.PerformClick()
+                frm.BTN_Close.PerformClick()
+            End Sub)
+        FORMMDI.MNU_DatabaseManager()
+        ' Automatic sizing is a licensed module: the test starts behind its check.
+        FORMMDI.APS_ANS_SizingMode = aps_ans_sizingmodeEnum.aps_ans_sizingmodeNetwork
+        ReDim PipeSizeRange(1)
+        NumberOfProjectPipeSizeRanges = 1
+        With PipeSizeRange(1)
+            .Name = "Steel"
+            .Material = Steel.Name
+            .NumDiscreteSizes = 3
+            ReDim .DiscreteSizeList(3)
+            For s As Integer = 1 To 3
+                .DiscreteSizeList(s).MSize = Steel.PipeSize(s).Name
+                .DiscreteSizeList(s).MType = Steel.PipeSize(s).PipeType(1).Name
+                .DiscreteSizeList(s).TrueDiameter = Steel.PipeSize(s).PipeType(1).ID / 12
+            Next
+        End With
+        ' Priced from every cost database, as the candidate sets page makes a new set.
+        AddRangeSetCostDB(1, "%ALL%")
+        PipeConstraints.ConstraintSet(PipeConstraints.CreateConstraintSet("Flow")).AddConstraintParam(CConstraintManager.pipeconstEnums.CNPIPE_MIN_MFLOW, "", 0.005!, "lbm/sec")
+        PipeObj(1).OptimizeFlag = optlevelEnum.optlevelDiscrete
+        PipeObj(1).PipeSizeRangeName = "Steel"
+        PipeObj(1).AddConstraint("Flow")
+        ' The objective page's material cost, then the sizing method page's discrete sizing.
+        Dim PageShown = Function() FORMSizingPanel.SplitContainerControl1.Panel1.Controls(0)
+        FORMMDI.SetActiveForm(FORMSizingPanel)
+        CType(PageShown(), SizingObjectiveUC).CHK_MaterialCost.Checked = True
+        For Page As Integer = 1 To 4
+            FORMSizingPanel.BTN_ButtonPanelRight.PerformClick()
+        Next
+        CType(PageShown(), SizingMethodUC).OPT_Optimize_Discrete.Checked = True
+        FORMMDI.MNU_AnalysisRun()
+        Assert.Empty(Dialogs.Messages)
+        Assert.Equal(Steel.PipeSize(2).PipeType(1).ID / 12, PipeObj(1).IDFeet(diaChangeEnum.diaSolver), 4)
+        Lines = FORMOutput.LST_GeneralOutput.Items.Cast(Of Object).Select(Function(o) o.ToString()).ToList()
+        Assert.Contains("Total Cost Of Items In Sizing (Initial Design) = 30,000  U.S. Dollars", Lines)
+        Assert.Contains("Total Cost Of Items In Sizing = 12,500  U.S. Dollars", Lines)
+        Assert.Contains("Total of All Model Costs = 12,500  U.S. Dollars", Lines)
+    End Sub
+
     <Fact>
     Public Sub DiscreteSizingRunStepsUpToTheCandidateThatCarriesTheFlow()
         BuildTwoPressureModel()
