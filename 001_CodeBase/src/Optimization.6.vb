@@ -1150,6 +1150,14 @@ Partial Module Optimization
                 If CostUnitsStyle <> unitstyleEnum.unitstyleWholeUnits Then
                     CostLabel = CostLabel & " (" & GetUnitStyleText(CostUnitsStyle) & ")"
                 End If
+                If CostSettings.CostDataType = optobjCategoryEnum.optobjCatMonetary Then
+                    ' UserUnitValue is the display value of one base unit and is applied as a
+                    ' multiplier to the base-unit values below. For engineering costs it comes from
+                    ' converting 1.0.
+                    UserUnitValue = Convert_From_USDollars(Units)
+                ElseIf CostSettings.CostDataType = optobjCategoryEnum.optobjCatEngineering Then
+                    UserUnitValue = ConvertEngCostValue(CostTypes(1), 1.0F, Units)
+                End If
                 ' At level 4 or higher, the list also reports whether the starting design was
                 ' feasible and its objective value.
                 If OptimizationData.OptimizeLevel >= 4 Then
@@ -1158,18 +1166,10 @@ Partial Module Optimization
                     Else
                         .Items.Add(LanguageObj.GetLangString(LangGroupEnum.langgroupCOST_INFO, "Initial design was infeasible", "", "", "", "") & ".")
                     End If
-                    CostValue1 = CSingle(InitialObjectiveValue, False, False)
+                    CostValue1 = UserUnitValue * CSingle(InitialObjectiveValue, False, False)
                     .Items.Add(LanguageObj.GetLangString(LangGroupEnum.langgroupCOST_INFO, "Total Cost Of Items In Sizing", "", "", "", "") & " (" & LanguageObj.GetLangString(LangGroupEnum.langgroupCOST_INFO, "Initial Design", "", "", "", "") & ") = " & FormatCostValue(CostValue1, CostUnitsStyle, -1, SubtotalFormatString) & "  " & CostLabel)
                 End If
 
-                If CostSettings.CostDataType = optobjCategoryEnum.optobjCatMonetary Then
-                    ' UserUnitValue is the display value of one base unit and is applied as a
-                    ' multiplier to the base-unit sums below. For engineering costs it comes from
-                    ' converting 1.0.
-                    UserUnitValue = Convert_From_USDollars(Units)
-                ElseIf CostSettings.CostDataType = optobjCategoryEnum.optobjCatEngineering Then
-                    UserUnitValue = ConvertEngCostValue(CostTypes(1), 1.0F, Units)
-                End If
                 ' The continuous objective is scaled back with ObjScaleFactor before unit
                 ' conversion. It is shown only at level 5 when Method is not 5.
                 If OptimizationData.OptimizeLevel = 5 And Not (OptimizationData.Method = 5) Then
