@@ -99,6 +99,10 @@ Public Class WrkspaceRenumberUC
 
     Private Sub WrkspaceRenumberUC_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Call CommonControls.SetFonts(Me)
+        ' The boxes open as their Leave handlers leave an empty box, so the first click has a
+        ' number to give and a step to the next one.
+        Me.TXT_NextNumber.Text = "1"
+        Me.TXT_RenumberIncrement.Text = "1"
 
     End Sub
 End Class

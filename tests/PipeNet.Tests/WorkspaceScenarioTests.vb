@@ -243,12 +243,7 @@ Public Class WorkspaceScenarioTests
         FORMMDI.Renumberer.OPT_ObjectRenumber_JctOnly.Checked = True
         FORMMDI.Renumberer.TXT_NextNumber.Text = "10"
         FORMMDI.Renumberer.TXT_RenumberIncrement.Text = "5"
-        Dim Overlay As Northwoods.Go.GoView = FORMWorkspace.DiagramRenumber
-        Dim Point As Drawing.Point = Overlay.ConvertDocToView(JctCentre(3))
-        Dim e As New MouseEventArgs(MouseButtons.Left, 1, Point.X, Point.Y, 0)
-        GetType(Control).GetMethod("OnMouseDown", Hidden).Invoke(Overlay, New Object() {e})
-        GetType(Control).GetMethod("OnMouseUp", Hidden).Invoke(Overlay, New Object() {e})
-        GetType(Control).GetMethod("OnClick", Hidden).Invoke(Overlay, New Object() {EventArgs.Empty})
+        RenumberClick(3)
         Assert.Equal(10, JctObj(3).Number)
         Assert.Equal(10, PipeObj(2).DownstreamJctLabel)
         Assert.Equal(10, PipeObj(3).UpstreamJctLabel)
@@ -261,6 +256,21 @@ Public Class WorkspaceScenarioTests
         ClickCommand(FORMMenus.tb_Edit_RenumberAutomatic)
         Assert.Equal({100, 105, 115, 110}, Enumerable.Range(1, 4).Select(Function(j) JctObj(j).Number).ToArray())
         Assert.Equal(115, PipeObj(3).UpstreamJctLabel)
+    End Sub
+
+    ' Edit, Renumber, Wizard as it opens, with junctions only and next number 70 typed: a click on
+    ' J4 makes it J70 and one on J3 J71, the page's increment 1 taking the next number on.
+    <Fact>
+    Public Sub RenumberWizardGoesOnFromItsOpeningIncrement()
+        BuildFourJunctionModel(100)
+        ClickCommand(FORMMenus.tb_Edit_RenumberWizard)
+        FORMMDI.Renumberer.OPT_ObjectRenumber_JctOnly.Checked = True
+        FORMMDI.Renumberer.TXT_NextNumber.Text = "70"
+        RenumberClick(4)
+        Assert.Equal("71", FORMMDI.Renumberer.TXT_NextNumber.Text)
+        RenumberClick(3)
+        Assert.Equal({1, 2, 71, 70}, Enumerable.Range(1, 4).Select(Function(j) JctObj(j).Number).ToArray())
+        Assert.Equal("72", FORMMDI.Renumberer.TXT_NextNumber.Text)
     End Sub
 
     ' Edit, Groups, Create Group with everything selected makes a group holding the four junctions
@@ -378,6 +388,16 @@ Public Class WorkspaceScenarioTests
             Mouse("Move", New Drawing.PointF(From.X + (Upto.X - From.X) * i / 5, From.Y + (Upto.Y - From.Y) * i / 5))
         Next
         Mouse("Up", Upto)
+    End Sub
+
+    ''' <summary>A click on junction Tag in the renumber overlay, through the view's own handling.</summary>
+    Private Shared Sub RenumberClick(ByVal Tag As Integer)
+        Dim Overlay As Northwoods.Go.GoView = FORMWorkspace.DiagramRenumber
+        Dim Point As Drawing.Point = Overlay.ConvertDocToView(JctCentre(Tag))
+        Dim e As New MouseEventArgs(MouseButtons.Left, 1, Point.X, Point.Y, 0)
+        GetType(Control).GetMethod("OnMouseDown", Hidden).Invoke(Overlay, New Object() {e})
+        GetType(Control).GetMethod("OnMouseUp", Hidden).Invoke(Overlay, New Object() {e})
+        GetType(Control).GetMethod("OnClick", Hidden).Invoke(Overlay, New Object() {EventArgs.Empty})
     End Sub
 
     ''' <summary>A click on a menu command, as the main window's command holder passes it on.</summary>
