@@ -200,11 +200,11 @@ DO_IT_NOW:
             Call COMPDATA.AutoConnectAll(True)
         End If
         '----------------------------------------------------------------------------
+        ModelChangeEffect(-1, False, False)
+        '----------------------------------------------------------------------------
         If CalcFlag <> 0 Then
             SetModelStatus(False, False, True)
         End If
-        '----------------------------------------------------------------------------
-        ModelChangeEffect(-1, False, False)
         UpdateEditMenus()
 
         Cursor.Current = OldCursor

@@ -231,6 +231,25 @@ Public Class WorkspaceScenarioTests
         Assert.Equal({-1}, JctPipes(1))
     End Sub
 
+    ' A branch J3 and a pipe P2 drawn to it with the pipe tool, picked by a rubber band: Edit,
+    ' Delete leaves the two-pressure model, every object defined, and Analysis, Run solves it, its
+    ' pipe carrying the hand flow 4.41E-4 lbm/s (JobTests).
+    <Fact>
+    Public Sub RunSolvesTheModelLeftByADelete()
+        BuildTwoPressureModel()
+        Dim Api As New AFTAPI.AFTAPIService
+        Assert.Equal("", Api.AFTAPIAddJctByCoords(JunctionTypeEnum.BRANCH, 3, 400, 300))
+        GetType(WorkspaceForm).GetMethod("ToolboxPipe_MouseDown", Hidden).Invoke(FORMWorkspace, New Object() {FORMWorkspace.ToolboxPipe, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)})
+        Drag(JctCentre(2), JctCentre(3))
+        Dim J3 As Drawing.PointF = JctCentre(3)
+        Drag(New Drawing.PointF(J3.X + 50, J3.Y + 50), New Drawing.PointF(J3.X - 26, J3.Y - 60))
+        ClickCommand(FORMMenus.tb_Edit_Delete)
+        Assert.Equal(1, MaxPipeIndex)
+        Assert.True(FORMMDI.ModelReady)
+        FORMMDI.MNU_AnalysisRun()
+        Assert.InRange(PipeResults(1).Mdot, 0.000441 * 0.97, 0.000441 * 1.03)
+    End Sub
+
     ' Edit, Renumber, Wizard with next number 10 and step 5 (junctions only): a click on J3 in the
     ' renumber overlay makes it J10 and its pipes' ends follow; Wizard again ends the mode. Automatic
     ' from 100 then numbers the junctions in the order of their numbers (1, 2, 4, 10): 100, 105,
