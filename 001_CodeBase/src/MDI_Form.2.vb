@@ -686,6 +686,9 @@ Partial Public Class MDI_Form
     ''' </summary>
     Public Sub MNU_AnalysisRun()
         Dim ErrorFlag As Boolean
+        ' The checklist's model flags are taken from the model on the screen: an edit such as a
+        ' renumbering or a delete clears them (ModelChangeEffect) without recomputing them.
+        SetModelStatus(False, True, False)
         If Not ModelReady Then
             Dim f As New CheckListForm
             f.FormUsage = CheckListForm.FormUsageEnum.formusageFromRun
