@@ -250,7 +250,7 @@ Public Class TransientTests
 
     ' As above with the upstream pressure rising from 16 psia at 0 s to 20 psia at 1 s, and the
     ' table set in the valve window's event frame to start when relief valve J4 (pipes 4 and 5, as
-    ' pipe 2, from J1 to J2; set in its window to open at 3.5 psid across it) is open. Closed, it
+    ' pipe 2, from J1 to J2; set in its window, not balanced, to open at 3.5 psid across it) is open. Closed, it
     ' passes no flow, so the pressure across it is the upstream pressure less 14.7 psia: 3.3 psid
     ' at 0.5 s, 3.7 psid at 0.6 s, so the table runs from 0.6 s. Valve flows as above: 2.4440E-5
     ' lbm/s at 0.6 s (18.4 psia, K 5000), 1.8379E-5 at 0.7 s (18.8 psia, K 27500) and 1.6267E-5 at
@@ -279,6 +279,7 @@ Public Class TransientTests
             .AddTransientData(0, 0.2, 50000)
         End With
         Dialogs.Answer(Of ReliefValveForm)(Sub(f)
+                                               f.CHK_ConstantBackpressure.Checked = False
                                                f.TXT_Pressure.Text = "3.5"
                                                f.BTN_OK.PerformClick()
                                            End Sub)
