@@ -446,6 +446,9 @@ Namespace DevExpress.XtraTreeList
                                        If e.KeyCode = Keys.Escape Then HideEditor()
                                    End Sub
             RaiseEvent ShownEditor(Me, EventArgs.Empty)
+            ' The in-place editor raises its column's settings' events, as the column's own editor.
+            Dim ev = ed.GetType().GetEvent("EditValueChanged")
+            If ev IsNot Nothing Then ev.AddEventHandler(ed, New EventHandler(Sub(s, e) col.ColumnEdit.RaiseEditValueChanged(s)))
         End Sub
 
         ''' <summary>The in-place editor now open, if any.</summary>
