@@ -404,6 +404,7 @@ Partial Class GraphDataForm
                             FORMGraph.lblError.Text = FORMGraph.ErrorMessages(0)
                         End If
                         ' ADD JUNCTION SERIES
+                        FORMGraph.AddJunctionLabels()
                         FORMGraph.ResetJunctionSeries()
 
                         ShowGraphSingle = True

@@ -381,8 +381,11 @@ Namespace DevExpress.XtraCharts
                     For Each spot In mPointSpots.Where(Function(t) t.Item1 Is s)
                         Dim args As New CustomDrawSeriesPointEventArgs(s, spot.Item2, spot.Item2.Values(0).ToString("G4"))
                         RaiseEvent CustomDrawSeriesPoint(Me, args)
+                        ' A label that resolves overlaps is kept inside the pane, beside its point.
+                        Dim lx = spot.Item3.X + 3, ly = spot.Item3.Y - 14
+                        If s.Label.ResolveOverlappingMode <> ResolveOverlappingMode.None Then lx = Math.Min(lx, plot.Right - g.MeasureString(args.LabelText, Font).Width) : ly = Math.Max(ly, plot.Top)
                         Using b As New SolidBrush(c)
-                            g.DrawString(args.LabelText, Font, b, spot.Item3.X + 3, spot.Item3.Y - 14)
+                            g.DrawString(args.LabelText, Font, b, lx, ly)
                         End Using
                     Next
                 End If

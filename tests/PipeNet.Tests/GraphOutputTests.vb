@@ -400,7 +400,7 @@ Public Class GraphOutputTests
         Assert.Equal(DevExpress.Utils.DefaultBoolean.True, FORMGraph.GraphHeader.Visibility)
         Assert.Equal(DevExpress.Utils.DefaultBoolean.True, FORMGraph.GraphAxisY.Title.Visibility)
         Assert.Equal("Pressure Static (psia)", FORMGraph.GraphAxisY.Title.Text)
-        Assert.Equal({"Pressure Static"}, FORMGraph.GRA_Data.Series.Cast(Of DevExpress.XtraCharts.Series)().Where(Function(s) s.Visible).Select(Function(s) s.LegendText))
+        Assert.Equal({"Pressure Static"}, FORMGraph.GRA_Data.Series.Cast(Of DevExpress.XtraCharts.Series)().Where(Function(s) s.Visible AndAlso s.ShowInLegend).Select(Function(s) s.LegendText))
         Dim Links = Function(Items As ToolStripItemCollection, Cmd As C1.Win.C1Command.C1Command) Items.Cast(Of ToolStripItem)().First(Function(i) TypeOf i.Tag Is C1.Win.C1Command.C1CommandLink AndAlso CType(i.Tag, C1.Win.C1Command.C1CommandLink).Command Is Cmd)
         Dim Format As ToolStripDropDownItem = CType(Links(FORMGraph.tsb_Graph_Results.Items, FORMGraph.cmFormat), ToolStripDropDownItem)
         Links(Format.DropDownItems, FORMGraph.tb_Gr_FmtAxisX).PerformClick()

@@ -13,6 +13,20 @@ Public Class GraphResultsTests
 
     Private Const Hidden As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
 
+    ' The two-pressure model with junction J3 of type JctType on a second path from UpTag to
+    ' DownTag: pipe 2 into J3 and pipe 3 out of it, each 500 ft of 0.05 ft.
+    Private Shared Function AddPathThrough(ByVal JctType As JunctionTypeEnum, ByVal UpTag As Integer, ByVal DownTag As Integer) As Integer
+        Dim Api As New AFTAPI.AFTAPIService
+        Assert.Equal("", Api.AFTAPIAddJctByCoords(JctType, 3, 250, 300))
+        Assert.Equal("", Api.AFTAPIAddPipe(2, UpTag, 3))
+        Assert.Equal("", Api.AFTAPIAddPipe(3, 3, DownTag))
+        AutoConnectAll(False)
+        For p As Integer = 2 To 3
+            PipeObj(p).LengthUnits = "feet" : PipeObj(p).AddLengthSegment(500) : PipeObj(p).IDUnits = "feet" : PipeObj(p).ID = 0.05 : PipeObj(p).IsPipeDefined(True)
+        Next
+        Return JctIndexFromTag(3)
+    End Function
+
     ' Analysis > Run, then Graph Results.
     Private Shared Sub RunAndShowGraphs()
         FORMMDI.MNU_AnalysisRun()
@@ -20,6 +34,18 @@ Public Class GraphResultsTests
         FORMMDI.SetActiveForm(FormGraphTabber)
         FORMMDIControls.tabTop.SelectedTabPage = FORMMDIControls.tbGraphList
     End Sub
+
+    ' J1 (14.8 psia) to J2 (14.7 psia) through branch J3, profiled along pipes 2 and 3.
+    Private Shared Sub RunBranchPath()
+        BuildTwoPressureModel()
+        Dim J As Integer = AddPathThrough(JunctionTypeEnum.BRANCH, 1, 2)
+        JctObj(J).IsJctDefined(False, False)
+        RunAndShowGraphs()
+    End Sub
+
+    Private Shared Function ToolbarItem(ByVal Items As ToolStripItemCollection, ByVal Cmd As C1.Win.C1Command.C1Command) As ToolStripItem
+        Return Items.Cast(Of ToolStripItem)().First(Function(i) TypeOf i.Tag Is C1.Win.C1Command.C1CommandLink AndAlso CType(i.Tag, C1.Win.C1Command.C1CommandLink).Command Is Cmd)
+    End Function
 
     Private Shared Function Points(ByVal s As DevExpress.XtraCharts.Series) As List(Of DevExpress.XtraCharts.SeriesPoint)
         Return s.Points.Cast(Of DevExpress.XtraCharts.SeriesPoint)().ToList()
@@ -47,6 +73,31 @@ Public Class GraphResultsTests
         Dim Line As List(Of DevExpress.XtraCharts.SeriesPoint) = Points(FORMGraph.GRA_Data.Series(0))
         Assert.Equal(102.042, Line.First().Values(0), 2)
         Assert.Equal(101.353, Line.Last().Values(0), 2)
+    End Sub
+
+    ' Profile of pipes 2 and 3 (500 ft each): J1 at 0 ft, J3 at 500 ft, J2 at 1000 ft, shown as
+    ' lines and labels; the toolbar's Show Junctions button hides them and shows them again.
+    <Fact>
+    Public Sub ShowJunctionsButtonTogglesTheJunctionsOfTheProfile()
+        RunBranchPath()
+        With FORMGraphData
+            .tab_Specs.SelectedTabPage = .tab_Profile
+            .chklst_ProfilePipes.SetItemChecked(1, True)
+            .chklst_ProfilePipes.SetItemChecked(2, True)
+            .btn_Apply.PerformClick()
+        End With
+        Dim Lines As List(Of DevExpress.XtraCharts.ConstantLine) = FORMGraph.GraphAxisX.ConstantLines
+        Dim Labels As DevExpress.XtraCharts.Series = FORMGraph.GRA_Data.Series.Cast(Of DevExpress.XtraCharts.Series)().Single(Function(s) s.Name = "Junctions")
+        Assert.Equal({"J1@0", "J3@500", "J2@1000"}, Lines.Select(Function(l) l.LegendText & "@" & CStr(l.AxisValue)))
+        Assert.Equal({"J1", "J3", "J2"}, Points(Labels).Select(Function(p) CStr(p.Tag)))
+        Dim Button As ToolStripItem = ToolbarItem(FORMGraph.tsb_Graph_Results.Items, FORMGraph.tb_Gr_ShowJctOverlay)
+        For Each Shown As Boolean In {False, True}
+            Assert.NotEqual(Shown, Labels.Visible)
+            Button.PerformClick()
+            Assert.Equal(Shown, Labels.Visible)
+            Assert.All(Lines, Sub(l) Assert.Equal(Shown, l.Visible))
+        Next
+        Assert.Empty(Dialogs.Messages)
     End Sub
 
 End Class
