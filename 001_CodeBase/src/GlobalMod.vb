@@ -307,12 +307,14 @@ Partial Module GlobalMod
     End Enum
 
     Public Enum ColumnEnum
-        Pipe_Pressure_Stag = 0
-        Pipe_Pressure_Static = 1
-        Pipe_MassFlow = 2
-        Pipe_Temperature_Static = 3
-        Pipe_Volumetric_flow = 4
-        Pipe_OutletVelocity = 5
+        ' A pipe design alert's parameters as the Design Alert Manager stores them: the
+        ' PipeOutputParams index of the average it lists.
+        Pipe_Pressure_Stag = 13
+        Pipe_Pressure_Static = 10
+        Pipe_MassFlow = 4
+        Pipe_Temperature_Static = 34
+        Pipe_Volumetric_flow = 3
+        Pipe_OutletVelocity = 7
         Pipe_Pressure_Total = 6
         Pipe_Velocity = 7
     End Enum

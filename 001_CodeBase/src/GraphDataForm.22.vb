@@ -489,11 +489,12 @@ Partial Friend Class GraphDataForm
             If chk_ProfileSteadyState.Checked Then
                 FORMGraph.GraphGrTransObj.ProfilePlots.Add(paramValEnum.paramValSteadyState)
             End If
-            ' Both design-alert curves are always requested, whether or not any alert was found.
-            FORMGraph.GraphGrTransObj.ProfilePlotMaxDesignAlert = True
-            FORMGraph.GraphGrTransObj.ProfilePlots.Add(paramValEnum.paramValDesignAlertMax)
-            FORMGraph.GraphGrTransObj.ProfilePlotMinDesignAlert = True
-            FORMGraph.GraphGrTransObj.ProfilePlots.Add(paramValEnum.paramValDesignAlertMin)
+            ' A design-alert curve is requested only for an alert found on the path, as the
+            ' pipe and junction graphs add theirs.
+            FORMGraph.GraphGrTransObj.ProfilePlotMaxDesignAlert = MaxDesignAlertExistsY1 Or MaxDesignAlertExistsY2
+            If FORMGraph.GraphGrTransObj.ProfilePlotMaxDesignAlert Then FORMGraph.GraphGrTransObj.ProfilePlots.Add(paramValEnum.paramValDesignAlertMax)
+            FORMGraph.GraphGrTransObj.ProfilePlotMinDesignAlert = MinDesignAlertExistsY1 Or MinDesignAlertExistsY2
+            If FORMGraph.GraphGrTransObj.ProfilePlotMinDesignAlert Then FORMGraph.GraphGrTransObj.ProfilePlots.Add(paramValEnum.paramValDesignAlertMin)
 
             ' ProfilePlots always starts with paramValMaxMin, so Count - 1 counts only the curves
             ' added after it. This overwrites the NumProfilePlots values set during group setup

@@ -100,4 +100,33 @@ Public Class GraphResultsTests
         Assert.Empty(Dialogs.Messages)
     End Sub
 
+    ' A pipe alert set of at most 102 kPa static pressure given to pipe 2 alone, ticked in the
+    ' profile's DA column: its line stands at 102 / 6.894757 = 14.7938 psia over pipe 2 (0 to
+    ' 500 ft), under the set's name, and over pipe 3 there is none; no minimum alert, no curve.
+    <Fact>
+    Public Sub DesignAlertOfAPipeIsDrawnOverItsPipeOnTheProfile()
+        RunBranchPath()
+        ' What the Design Alert Manager's Update and the pipe window's OK store: the manager's
+        ' Pressure Static, the average's output parameter 10.
+        Dim SetIndex As Integer = DesignAlertMgr.CreateNewDASet("Max P", COMPDATA.objtypesEnum.objtypePipe, CDesignAlertSet.actiontypeEnum.actiontypeAny_OR)
+        DesignAlertMgr.DesignAlertSet(SetIndex).AddDAParameter(10, MaxMinEnum.MaxFlag, 102.0!, "kPa")
+        PipeObj(PipeIndexFromTag(2)).AddDesignAlert(DesignAlertMgr.DesignAlertSet(SetIndex).DASetID, 2)
+        With FORMGraphData
+            .tab_Specs.SelectedTabPage = .tab_Profile
+            .chklst_ProfilePipes.SetItemChecked(1, True)
+            .chklst_ProfilePipes.SetItemChecked(2, True)
+            ' A click on the row's DA check cell.
+            Dim Tree As DevExpress.XtraTreeList.TreeList = .tvw_ProfileParameters.tvw_Params
+            GetType(DevExpress.XtraTreeList.TreeList).GetMethod("ChangeCellValue", Hidden).Invoke(Tree, {Tree.Nodes(0), .tvw_ProfileParameters.clDA, True})
+            .btn_Apply.PerformClick()
+        End With
+        Assert.Empty(Dialogs.Messages)
+        Dim Alerts As DevExpress.XtraCharts.Series() = FORMGraph.GRA_Data.Series.Cast(Of DevExpress.XtraCharts.Series)().Skip(1).Where(Function(s) s.Name <> "Junctions").ToArray()
+        Assert.Equal({"Max P"}, Alerts.Select(Function(s) s.LegendText))
+        Dim Drawn As List(Of DevExpress.XtraCharts.SeriesPoint) = Points(Alerts(0)).Where(Function(p) Not p.IsEmpty).ToList()
+        Assert.All(Drawn, Sub(p) Assert.Equal(14.7938, p.Values(0), 3))
+        Assert.Equal({0.0, 500.0}, {Drawn.First().NumericalArgument, Drawn.Last().NumericalArgument})
+        Assert.True(Points(Alerts(0)).Where(Function(p) p.NumericalArgument > 500).All(Function(p) p.IsEmpty))
+    End Sub
+
 End Class
