@@ -218,6 +218,8 @@ Partial Friend Class GraphDataForm
 				If Not cmb_PvSCurveType.Items.Contains("Single") Then _
 				cmb_PvSCurveType.Items.Add("Single")
 				
+				LoadDataPoints(cmb_PvSDataPoints)
+				
 				' Composite curves are offered only when more than one pump carries flow.
 				If NumPumpsWithFlow > 1 Then
 					If Not cmb_PvSCurveType.Items.Contains("Parallel (Composite)") Then _
@@ -263,6 +265,8 @@ Partial Friend Class GraphDataForm
 				cmb_SystemSearchMethod.Items.Add("Interpolation (recommended)")
 				If Not cmb_SystemSearchMethod.Items.Contains("Incremental") Then _
 				cmb_SystemSearchMethod.Items.Add("Incremental")
+				
+				LoadDataPoints(cmb_SystemDataPoints)
 				
 				Dim emptystring As String = ""
 				' These defaults are applied on every call, so an earlier choice is replaced.
@@ -370,6 +374,21 @@ Partial Friend Class GraphDataForm
 		ValidateMe()
 		
     End Sub
+	
+	''' <summary>
+	''' Fills an empty "Data Points Per Curve" list with the counts a curve can be drawn with, up
+	''' to the full 31 points the guidance recommends, which is selected. A list already filled
+	''' keeps the user's choice.
+	''' </summary>
+	Private Sub LoadDataPoints(ByVal Combo As AFTComboBox)
+		If Combo.Items.Count > 0 Then Exit Sub
+		Combo.BindStart()
+		For i As Integer = 2 To 31
+			Combo.AFTListAdd(CStr(i), i)
+		Next
+		Combo.BindEnd()
+		Combo.AFTListSetSelectedItem(31, True)
+	End Sub
 	
 	Private Sub Show_TransientForceData(ByRef ErrorFlag As Boolean, ByVal Y2 As Boolean)
 	End Sub

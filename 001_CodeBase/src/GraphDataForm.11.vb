@@ -344,7 +344,7 @@ Partial Friend Class GraphDataForm
                 End If
 
                 FlowDP = CurrentFlow * TotalFlow
-                SystemDP = CSng(CompressorDP(JctIdxSelectedPump, FlowDP, True, MaxPumpSpeed, False, False, CurrentPumpDensity) * PressureGradient)
+                SystemDP = CSng(CompressorDP(JctIdxSelectedPump, FlowDP, True, MaxPumpSpeed * 100, False, False, CurrentPumpDensity) * PressureGradient)
                 ' Negative heads are clipped to 0 before they update Maxhead.
                 If SystemDP < 0 Then SystemDP = 0
                 Maxhead = CSng(Maximum(SystemDP, Maxhead)) 'holds the Max head as generated in the system curve
@@ -455,7 +455,7 @@ Partial Friend Class GraphDataForm
                         ' next solve sees the same pump setup as the first.
                         JctObj(JctIdxSelectedPump).JPump.PumpType = 0
                         FlowDP = CurrentFlow * TotalFlow
-                        SystemDP = CSng(CompressorDP(JctIdxSelectedPump, FlowDP, True, MaxPumpSpeed, False, False, -1) * PressureGradient)
+                        SystemDP = CSng(CompressorDP(JctIdxSelectedPump, FlowDP, True, MaxPumpSpeed * 100, False, False, -1) * PressureGradient)
                         JctObj(JctIdxSelectedPump).JPump.PumpType = 2 'to set system constant
 
                         Maxhead = CSng(Maximum(SystemDP, Maxhead))

@@ -129,4 +129,53 @@ Public Class GraphResultsTests
         Assert.True(Points(Alerts(0)).Where(Function(p) p.NumericalArgument > 500).All(Function(p) p.IsEmpty))
     End Sub
 
+    ' Air at 68 deg. F from J2 (14.7 psia) through pipe 2, compressor J3 (rise 0.5 - 0.04 Q^2 psid,
+    ' Q in lbm/hr) and pipe 3 into J1 (15.0 psia), six points per curve from 1E-4 to 6E-4 lbm/s.
+    ' The compressor's curve: Q = 0.36 lbm/hr gives 0.494816 psid, 2.16 lbm/hr 0.313376 psid. The
+    ' system curve, laminar isothermal pipes (Hagen-Poiseuille with rho = p/RT, mu = 1.81E-5 Pa s):
+    ' P^2 falls by 256 mu R T L m / (gc pi D^4) = 3345 psia^2 per lbm/s in each pipe, so the rise
+    ' needed is sqrt(15^2 + 3345 m) - sqrt(14.7^2 - 3345 m) = 0.32253 psid at 1E-4 lbm/s and
+    ' 0.43517 psid at 6E-4 lbm/s (python3). The System Curve tab draws the same system curve.
+    <Fact>
+    Public Sub CompressorAndSystemCurvesAreDrawnWithTheDataPointsListed()
+        BuildTwoPressureModel(15.0!)
+        Dim J As Integer = AddPathThrough(JunctionTypeEnum.PUMP, 2, 1)
+        ' What the compressor window's OK leaves for a curve of pressure rise against mass flow.
+        With JctObj(J).JPump
+            .PumpType = 0 : .Speed = 1 : .AddPumpConfig() : .CurrentConfig = 1
+            .FlowType = 1 : .FlowUnits = "lbm/hr" : .PressureType = 1 : .PressureUnits = "psid"
+            .PumpConfig(1).CurveFitConstant(0) = 0.5 : .PumpConfig(1).CurveFitConstant(2) = -0.04
+        End With
+        JctObj(J).IsJctDefined(False, False)
+        RunAndShowGraphs()
+        Dim Curve = Function(Name As String) Points(FORMGraph.GRA_Data.Series.Cast(Of DevExpress.XtraCharts.Series)().Single(Function(s) s.LegendText = Name))
+        Dim SystemCurve = Sub(Line As List(Of DevExpress.XtraCharts.SeriesPoint))
+                              Assert.Equal(0.0001, Line.First().NumericalArgument, 6)
+                              Assert.Equal(0.0006, Line.Last().NumericalArgument, 6)
+                              Assert.InRange(Line.First().Values(0), 0.32253 * 0.99, 0.32253 * 1.01)
+                              Assert.InRange(Line.Last().Values(0), 0.43517 * 0.99, 0.43517 * 1.01)
+                          End Sub
+        With FORMGraphData
+            .tab_Specs.SelectedTabPage = .tab_PvS
+            .lst_PvSSinglePumps.SelectedIndex = 0
+            .opt_PvSFlowRangeUser.Checked = True
+            .txt_PvSFlowStart.Text = "0.0001"
+            .txt_PvSFlowEnd.Text = "0.0006"
+            .cmb_PvSDataPoints.SelectedIndex = .cmb_PvSDataPoints.FindStringExact("6")
+            .btn_Apply.PerformClick()
+            Assert.Equal(6, Curve("3").Count)
+            Assert.Equal(0.494816, Curve("3").First().Values(0), 5)
+            Assert.Equal(0.313376, Curve("3").Last().Values(0), 5)
+            SystemCurve(Curve("SYSTEM"))
+            .tab_Specs.SelectedTabPage = .tab_SystemCurve
+            .cmb_SystemJunctions.SelectedIndex = .cmb_SystemJunctions.Items.Cast(Of Object).ToList().FindIndex(Function(i) .cmb_SystemJunctions.GetItemText(i).StartsWith("3 "))
+            .txt_SystemFlowStart.Text = "0.0001"
+            .txt_SystemFlowEnd.Text = "0.0006"
+            .cmb_SystemDataPoints.SelectedIndex = .cmb_SystemDataPoints.FindStringExact("6")
+            .btn_Apply.PerformClick()
+            SystemCurve(Points(FORMGraph.GRA_Data.Series.Cast(Of DevExpress.XtraCharts.Series)().Single()))
+        End With
+        Assert.Empty(Dialogs.Messages)
+    End Sub
+
 End Class
