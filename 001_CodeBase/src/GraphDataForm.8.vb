@@ -383,8 +383,10 @@ ByVal e As System.Windows.Forms.ItemCheckEventArgs) Handles chklst_PvSMultiplePu
         End With
     End Sub
 
+    ' A parameter checked from the keyboard (space) changes no selection, so the key's release
+    ' loads its units as a click's selection does.
     Private Sub LST_ParametersSelectedSolutions_SelectedIndexChanged(ByVal eventSender As System.Object, _
-                                                                     ByVal eventArgs As System.EventArgs) Handles chklst_SolutionsParameters.SelectedIndexChanged
+                                                                     ByVal eventArgs As System.EventArgs) Handles chklst_SolutionsParameters.SelectedIndexChanged, chklst_SolutionsParameters.KeyUp
 
         DirtyLeftTitle = True
         DirtyLegend = True

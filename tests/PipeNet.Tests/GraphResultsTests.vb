@@ -178,4 +178,30 @@ Public Class GraphResultsTests
         Assert.Empty(Dialogs.Messages)
     End Sub
 
+    ' Junction stagnation temperature, its parameter checked from the keyboard (selected, then
+    ' space): adiabatic pipes keep the 68 deg. F of the supplies at every junction, plotted in the
+    ' Output window's deg. F (not 527.67 deg. R).
+    <Fact>
+    Public Sub SolutionGraphOfAJunctionParameterTakesItsUnits()
+        RunBranchPath()
+        With FORMGraphData
+            .tab_Specs.SelectedTabPage = .tab_Solutions
+            .cmb_SolutionsComponentsFilter.SelectedIndex = 1
+            For i As Integer = 0 To .chklst_SolutionsComponents.Items.Count - 1
+                .chklst_SolutionsComponents.SetItemChecked(i, True)
+            Next
+            Dim List As CheckedListBox = .chklst_SolutionsParameters
+            List.SelectedIndex = List.Items.Cast(Of Object).ToList().FindIndex(Function(i) List.GetItemText(i) = "Temperature Stagnation Inlet")
+            For Each Key As Object() In {New Object() {"OnKeyDown", New KeyEventArgs(Keys.Space)}, New Object() {"OnKeyPress", New KeyPressEventArgs(" "c)}, New Object() {"OnKeyUp", New KeyEventArgs(Keys.Space)}}
+                List.GetType().GetMethod(CStr(Key(0)), Hidden).Invoke(List, {Key(1)})
+            Next
+            Assert.Equal("deg. F", .cmb_SolutionsYUnits.Text)
+            .btn_Apply.PerformClick()
+        End With
+        Assert.Empty(Dialogs.Messages)
+        Assert.EndsWith("(deg. F)", FORMGraph.GraphAxisY.Title.Text)
+        Assert.Equal(3, Points(FORMGraph.GRA_Data.Series(0)).Count)
+        Assert.All(Points(FORMGraph.GRA_Data.Series(0)), Sub(p) Assert.Equal(68.0, p.Values(0), 2))
+    End Sub
+
 End Class
