@@ -280,7 +280,8 @@ Friend Class CGraphSetFormat
     ''' <summary>
     ''' Puts the format on the graph. Titles the user typed are always put back; with
     ''' ApplyTitles the saved header and axis titles are put back as well. Axis ranges are set
-    ''' only where auto-scale is off; series looks are matched by position.
+    ''' only where auto-scale is off (elsewhere the axis takes its automatic range); series looks
+    ''' are matched by position.
     ''' </summary>
     Public Sub ApplyProperties(ByVal gf As GraphForm, ByVal ApplyTitles As Boolean)
         If gf Is Nothing Then Exit Sub
@@ -342,6 +343,8 @@ Friend Class CGraphSetFormat
 
     Private Shared Sub ApplyRange(ByVal ax As DevExpress.XtraCharts.Axis2D, ByVal Auto As Boolean, ByVal MinValue As Double, ByVal MaxValue As Double)
         If Auto Or MaxValue <= MinValue Then
+            ' A range typed in the format menu is held in the whole range: it goes back to automatic too.
+            ax.WholeRange.Auto = True
             ax.VisualRange.Auto = True
         Else
             ax.VisualRange.Auto = False

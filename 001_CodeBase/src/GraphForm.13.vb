@@ -164,8 +164,10 @@ Partial Friend Class GraphForm
         txtMax.Enabled = Not chkAutoScale.Checked
         txtMajor.Enabled = Not chkAutoScale.Checked
         ' GraphReset runs before the text boxes are read, so they show the recalculated automatic
-        ' range.
+        ' range; writing them there changes no axis.
         If chkAutoScale.Checked Then
+            Dim KeepTextchange As Boolean = doTextchange
+            doTextchange = False
             Select Case chkAutoScale.Tag.ToString
                 Case "X"
                     GraphReset(GraphAreaEnum.XAxisScale)
@@ -191,6 +193,7 @@ Partial Friend Class GraphForm
                     GraphGraphset.Format.AutoScaleY2 = chkAutoScale.Checked
                     AutoScaleY2 = chkAutoScale.Checked
             End Select
+            doTextchange = KeepTextchange
         Else
             Select Case chkAutoScale.Tag.ToString
                 Case "X"

@@ -48,7 +48,9 @@ Partial Friend Class GraphForm
                 GraphAxisX.Title.Text = CType(GraphAxisX.Title.Tag, String)
             End If
             'Now do X-range, first the default range that comes with the graph
+            ' With none held, the range goes back to the automatic one.
             If GraphAxisX.WholeRange.Tag Is Nothing Then
+                GraphAxisX.WholeRange.Auto = True
             Else
                 ' WholeRange.Tag holds at least four values: min, max, grid spacing and minor tick
                 ' count. The tick count goes through GraphAxisTickCountSet, which hides minor
@@ -62,9 +64,11 @@ Partial Friend Class GraphForm
             End If
         End If
 
+        If area = GraphAreaEnum.XAxisScale And GraphAxisX.WholeRange.Tag Is Nothing Then GraphAxisX.WholeRange.Auto = True
         If area = GraphAreaEnum.XAxisScale And GraphAxisX.WholeRange.Tag IsNot Nothing Then
             ' This scale-only reset puts back the four-value range array held in WholeRange.Tag;
-            ' with none held the automatic range stays. The title and font are left as they are.
+            ' with none held (above) the range goes back to the automatic one. The title and font
+            ' are left as they are.
             axisRange = CType(GraphAxisX.WholeRange.Tag, Double())
             GraphAxisX.WholeRange.MinValue = axisRange(0)
             GraphAxisX.WholeRange.MaxValue = axisRange(1)
@@ -85,6 +89,7 @@ Partial Friend Class GraphForm
             End If
             'Now do Y-range
             If GraphAxisY.WholeRange.Tag Is Nothing Then
+                GraphAxisY.WholeRange.Auto = True
             Else
                 axisRange = CType(GraphAxisY.WholeRange.Tag, Double())
                 GraphAxisY.WholeRange.MinValue = axisRange(0)
@@ -95,6 +100,7 @@ Partial Friend Class GraphForm
             End If
         End If
 
+        If area = GraphAreaEnum.YAxisScale And GraphAxisY.WholeRange.Tag Is Nothing Then GraphAxisY.WholeRange.Auto = True
         If area = GraphAreaEnum.YAxisScale And GraphAxisY.WholeRange.Tag IsNot Nothing Then
                 axisRange = CType(GraphAxisY.WholeRange.Tag, Double())
                 GraphAxisY.WholeRange.MinValue = axisRange(0)
@@ -115,6 +121,7 @@ Partial Friend Class GraphForm
             ' CType of a Nothing Tag gives Nothing here, so the check comes after the cast rather
             ' than on the Tag.
             If axisRange Is Nothing Then
+                GraphAxisY2.WholeRange.Auto = True
             Else
                 GraphAxisY2.WholeRange.MinValue = axisRange(0)
                 GraphAxisY2.WholeRange.MaxValue = axisRange(1)
@@ -126,6 +133,7 @@ Partial Friend Class GraphForm
         If area = GraphAreaEnum.Yaxis2Scale Then
             axisRange = CType(GraphAxisY2.WholeRange.Tag, Double())
             If axisRange Is Nothing Then
+                GraphAxisY2.WholeRange.Auto = True
             Else
                 GraphAxisY2.WholeRange.MinValue = axisRange(0)
                 GraphAxisY2.WholeRange.MaxValue = axisRange(1)

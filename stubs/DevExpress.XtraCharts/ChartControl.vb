@@ -129,7 +129,7 @@ Namespace DevExpress.XtraCharts
             Return ComputeRange(axis)
         End Function
 
-        Private Function ComputeRange(axis As Axis2D) As Tuple(Of Double, Double)
+        Friend Function ComputeRange(axis As Axis2D) As Tuple(Of Double, Double)
             Dim lo = Double.PositiveInfinity, hi = Double.NegativeInfinity
             For Each s In Series
                 If Not s.Visible OrElse Not AxisOfSeries(s, axis.IsX) Is axis Then Continue For

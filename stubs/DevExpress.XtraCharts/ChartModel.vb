@@ -459,7 +459,18 @@ Namespace DevExpress.XtraCharts
         Private mMax As Object
         Friend Axis As Axis2D
 
-        Public Property Auto As Boolean = True
+        Private mAuto As Boolean = True
+
+        ''' <summary>True takes the range from the data, which the chart works out at once.</summary>
+        Public Property Auto As Boolean
+            Get
+                Return mAuto
+            End Get
+            Set(value As Boolean)
+                mAuto = value
+                If value AndAlso Axis IsNot Nothing AndAlso Axis.Diagram IsNot Nothing AndAlso Axis.Diagram.Chart IsNot Nothing Then Axis.Diagram.Chart.ComputeRange(Axis)
+            End Set
+        End Property
         Public Property AutoSideMargins As Boolean = True
         Public Property AlwaysShowZeroLevel As Boolean
         Public Property SideMarginsValue As Double

@@ -204,4 +204,47 @@ Public Class GraphResultsTests
         Assert.All(Points(FORMGraph.GRA_Data.Series(0)), Sub(p) Assert.Equal(68.0, p.Values(0), 2))
     End Sub
 
+    ' Profile of pipe 1 (14.8 to 14.7 psia): a Y range of 19 to 18.25 typed in the format menu
+    ' leaves the graph empty; Apply, Reset to Default Format and a tick of Auto Scale each give the
+    ' axis its automatic range again, over the data.
+    <Fact>
+    Public Sub AutoScaleResetAndApplyUndoATypedYRange()
+        BuildTwoPressureModel()
+        RunAndShowGraphs()
+        With FORMGraphData
+            .tab_Specs.SelectedTabPage = .tab_Profile
+            .chklst_ProfilePipes.SetItemChecked(0, True)
+            .btn_Apply.PerformClick()
+        End With
+        Dim Axis As DevExpress.XtraCharts.Axis2D = FORMGraph.GraphAxisY
+        Dim TypeRange = Sub()
+                            Dim Format As ToolStripDropDownItem = CType(ToolbarItem(FORMGraph.tsb_Graph_Results.Items, FORMGraph.cmFormat), ToolStripDropDownItem)
+                            ToolbarItem(Format.DropDownItems, FORMGraph.tb_Gr_FmtAxisY).PerformClick()
+                            FORMGraph.chkAutoScale.Checked = False
+                            FORMGraph.txtMin.Text = "19"
+                            FORMGraph.txtMax.Text = "18.25"
+                            ' Drawn so, as on the screen.
+                            FORMGraph.GRA_Data.Refresh()
+                            Assert.Equal({19.0, 18.25}, {CDbl(Axis.WholeRange.MinValue), CDbl(Axis.WholeRange.MaxValue)})
+                        End Sub
+        Dim Automatic = Sub()
+                            Assert.True(Axis.WholeRange.Auto)
+                            Assert.InRange(14.7, CDbl(Axis.WholeRange.MinValue), CDbl(Axis.WholeRange.MaxValue))
+                            Assert.InRange(14.8, CDbl(Axis.WholeRange.MinValue), CDbl(Axis.WholeRange.MaxValue))
+                        End Sub
+        TypeRange()
+        FORMGraphData.btn_Apply.PerformClick()
+        Automatic()
+        TypeRange()
+        ' Reset to Default Format, from the format menu.
+        Dim Reset As C1.Win.C1Command.C1CommandLink = FORMGraph.cmGraphObject.CommandLinks.Cast(Of C1.Win.C1Command.C1CommandLink).First(Function(l) l.Command Is FORMGraph.tb_ResetDefault)
+        GetType(C1.Win.C1Command.C1Command).GetMethod("Invoke", Hidden).Invoke(FORMGraph.tb_ResetDefault, {Reset})
+        Automatic()
+        TypeRange()
+        FORMGraph.chkAutoScale.Checked = True
+        Automatic()
+        Assert.Equal(CDbl(Axis.WholeRange.MaxValue), CDbl(FORMGraph.txtMax.Text), 4)
+        Assert.Empty(Dialogs.Messages)
+    End Sub
+
 End Class
