@@ -43,6 +43,14 @@ Public Class GraphResultsTests
         RunAndShowGraphs()
     End Sub
 
+    ' The Profile tab of Graph Results with the pipes of the given rows ticked.
+    Private Shared Sub ProfileOf(ByVal ParamArray Rows As Integer())
+        FORMGraphData.tab_Specs.SelectedTabPage = FORMGraphData.tab_Profile
+        For Each Row As Integer In Rows
+            FORMGraphData.chklst_ProfilePipes.SetItemChecked(Row, True)
+        Next
+    End Sub
+
     Private Shared Function ToolbarItem(ByVal Items As ToolStripItemCollection, ByVal Cmd As C1.Win.C1Command.C1Command) As ToolStripItem
         Return Items.Cast(Of ToolStripItem)().First(Function(i) TypeOf i.Tag Is C1.Win.C1Command.C1CommandLink AndAlso CType(i.Tag, C1.Win.C1Command.C1CommandLink).Command Is Cmd)
     End Function
@@ -57,9 +65,8 @@ Public Class GraphResultsTests
     Public Sub UnitsPickedInTheParameterTreeAreTheGraphsUnits()
         BuildTwoPressureModel()
         RunAndShowGraphs()
+        ProfileOf(0)
         With FORMGraphData
-            .tab_Specs.SelectedTabPage = .tab_Profile
-            .chklst_ProfilePipes.SetItemChecked(0, True)
             Dim Tree As DevExpress.XtraTreeList.TreeList = .tvw_ProfileParameters.tvw_Params
             Tree.FocusedNode = Tree.Nodes(0)
             GetType(DevExpress.XtraTreeList.TreeList).GetMethod("ShowEditorAt", Hidden).Invoke(Tree, {Tree.Nodes(0), .tvw_ProfileParameters.clUnitsDisp})
@@ -80,12 +87,8 @@ Public Class GraphResultsTests
     <Fact>
     Public Sub ShowJunctionsButtonTogglesTheJunctionsOfTheProfile()
         RunBranchPath()
-        With FORMGraphData
-            .tab_Specs.SelectedTabPage = .tab_Profile
-            .chklst_ProfilePipes.SetItemChecked(1, True)
-            .chklst_ProfilePipes.SetItemChecked(2, True)
-            .btn_Apply.PerformClick()
-        End With
+        ProfileOf(1, 2)
+        FORMGraphData.btn_Apply.PerformClick()
         Dim Lines As List(Of DevExpress.XtraCharts.ConstantLine) = FORMGraph.GraphAxisX.ConstantLines
         Dim Labels As DevExpress.XtraCharts.Series = FORMGraph.GRA_Data.Series.Cast(Of DevExpress.XtraCharts.Series)().Single(Function(s) s.Name = "Junctions")
         Assert.Equal({"J1@0", "J3@500", "J2@1000"}, Lines.Select(Function(l) l.LegendText & "@" & CStr(l.AxisValue)))
@@ -111,10 +114,8 @@ Public Class GraphResultsTests
         Dim SetIndex As Integer = DesignAlertMgr.CreateNewDASet("Max P", COMPDATA.objtypesEnum.objtypePipe, CDesignAlertSet.actiontypeEnum.actiontypeAny_OR)
         DesignAlertMgr.DesignAlertSet(SetIndex).AddDAParameter(10, MaxMinEnum.MaxFlag, 102.0!, "kPa")
         PipeObj(PipeIndexFromTag(2)).AddDesignAlert(DesignAlertMgr.DesignAlertSet(SetIndex).DASetID, 2)
+        ProfileOf(1, 2)
         With FORMGraphData
-            .tab_Specs.SelectedTabPage = .tab_Profile
-            .chklst_ProfilePipes.SetItemChecked(1, True)
-            .chklst_ProfilePipes.SetItemChecked(2, True)
             ' A click on the row's DA check cell.
             Dim Tree As DevExpress.XtraTreeList.TreeList = .tvw_ProfileParameters.tvw_Params
             GetType(DevExpress.XtraTreeList.TreeList).GetMethod("ChangeCellValue", Hidden).Invoke(Tree, {Tree.Nodes(0), .tvw_ProfileParameters.clDA, True})
@@ -211,11 +212,8 @@ Public Class GraphResultsTests
     Public Sub AutoScaleResetAndApplyUndoATypedYRange()
         BuildTwoPressureModel()
         RunAndShowGraphs()
-        With FORMGraphData
-            .tab_Specs.SelectedTabPage = .tab_Profile
-            .chklst_ProfilePipes.SetItemChecked(0, True)
-            .btn_Apply.PerformClick()
-        End With
+        ProfileOf(0)
+        FORMGraphData.btn_Apply.PerformClick()
         Dim Axis As DevExpress.XtraCharts.Axis2D = FORMGraph.GraphAxisY
         Dim TypeRange = Sub()
                             Dim Format As ToolStripDropDownItem = CType(ToolbarItem(FORMGraph.tsb_Graph_Results.Items, FORMGraph.cmFormat), ToolStripDropDownItem)
