@@ -335,7 +335,7 @@ Partial Friend Class OutputForm
 				
 				Dim NewChangeForm As New UnitChangeForm
 				With NewChangeForm
-					.ObjType = COMPDATA.objtypesEnum.objtypeValveSummary
+					.ObjType = outputgridEnum.OutputSumGrid
 					.UsesUnits = UsesUnits
 					.SummaryGridIndex = SummaryGrid.SummaryGridIndex
 					.OutputParameter = ParamID

@@ -208,6 +208,8 @@ Partial Module SolveMod
                 Case JctOutputParameters.OUT_JCT_SOLUTION_STATUS, JctOutputParameters.OUT_JCT_SPECIAL_COND : Return JctObj(j).SpecialConditionSolver
                 'a control valve: 0 controlling, 1 failed on its inlet side, 2 on its outlet side (ControlValveFlow)
                 Case JctOutputParameters.OUT_JCT_STATE : If JctObj(j).JctType = JunctionTypeEnum.CONTROL_VALVE Then Return JctObj(j).JControlValve.SolverFailureState Else Return 0
+                'the area at which the flow through the junction would be sonic, expanded isentropically from its inlet
+                Case JctOutputParameters.OUT_JCT_SONIC : Kind = ValueKindEnum.kArea : Return SonicArea(.MdotThru, .PStagIn, .TStagIn)
                 Case Else
                     Return 0
             End Select
@@ -313,10 +315,13 @@ Partial Module SolveMod
                     Case valvesumOutputEnum.valvesumPOutlet : V = JctValue(j, JctOutputParameters.OUT_JCT_P_OUT, Kind)
                     Case valvesumOutputEnum.valvesumDPStatic : V = JctValue(j, JctOutputParameters.OUT_JCT_DP, Kind)
                     Case valvesumOutputEnum.valvesumState : V = JctValue(j, JctOutputParameters.OUT_JCT_STATE, Kind)
-                    Case valvesumOutputEnum.valvesumK : V = JctResults(j).K
+                    Case valvesumOutputEnum.valvesumK : V = ValveOperatingK(j)
+                    Case valvesumOutputEnum.valvesumCv, valvesumOutputEnum.valvesumCvEst : V = ValveOperatingCv(j)
+                    Case valvesumOutputEnum.valvesumOpenPct : V = ValveOpenPercent(j) : If V > GetSpecialOutputFlags(0, True) Then V = V / 100 : Kind = ValueKindEnum.kFraction
                 End Select
+                V = SummaryStepValue(TransObjTypeEnum.TransObjTypeValve, j, i, ParamID, TimeStep, V)
             End If
-            If ConvertUnits Then V = ConvertFromSolver(V, Kind, Units)
+            If ConvertUnits And V > GetSpecialOutputFlags(0, True) Then V = ConvertFromSolver(V, Kind, Units)
             Values(i) = V
         Next i
     End Sub
@@ -335,13 +340,15 @@ Partial Module SolveMod
             If j > 0 And j <= JctResults.GetUpperBound(0) Then
                 Select Case ParamID
                     Case tanksumOutputEnum.TanksumSurfacePressure : V = JctValue(j, JctOutputParameters.OUT_JCT_PO_IN, Kind)
-                    Case tanksumOutputEnum.TanksumNetMassFlow : V = JctValue(j, JctOutputParameters.OUT_JCT_MASS_FLOW, Kind)
+                    'into the tank: the junction's net flow is the flow it passes into its pipes
+                    Case tanksumOutputEnum.TanksumNetMassFlow : V = -JctValue(j, JctOutputParameters.OUT_JCT_MASS_FLOW, Kind)
                     Case tanksumOutputEnum.TanksumNetVolumeFlow : V = JctValue(j, JctOutputParameters.OUT_JCT_VOL_FLOW, Kind)
                     Case tanksumOutputEnum.tanksumTemperature : V = JctValue(j, JctOutputParameters.OUT_JCT_TO_IN, Kind)
                     Case tanksumOutputEnum.TanksumSurfaceElev : V = JctValue(j, JctOutputParameters.OUT_JCT_ELEV_IN, Kind)
                 End Select
+                V = SummaryStepValue(TransObjTypeEnum.TransObjTypeTank, j, i, ParamID, TimeStep, V)
             End If
-            If ConvertUnits Then V = ConvertFromSolver(V, Kind, Units)
+            If ConvertUnits And V > GetSpecialOutputFlags(0, True) Then V = ConvertFromSolver(V, Kind, Units)
             Values(i) = V
         Next i
     End Sub
@@ -361,15 +368,22 @@ Partial Module SolveMod
                 Select Case ParamID
                     Case pumpsumOutputEnum.pumpsumVolumeFlow : V = JctValue(j, JctOutputParameters.OUT_JCT_Q_THRU, Kind)
                     Case pumpsumOutputEnum.pumpsumMassFlow : V = JctValue(j, JctOutputParameters.OUT_JCT_M_THRU, Kind)
-                    Case pumpsumOutputEnum.pumpsumDP : V = -JctValue(j, JctOutputParameters.OUT_JCT_DPO, Kind)
-                    Case pumpsumOutputEnum.pumpsumDH : V = -JctValue(j, JctOutputParameters.OUT_JCT_DH, Kind)
+                    Case pumpsumOutputEnum.pumpsumDPo : V = -JctValue(j, JctOutputParameters.OUT_JCT_DPO, Kind)
+                    Case pumpsumOutputEnum.pumpsumDP : V = -JctValue(j, JctOutputParameters.OUT_JCT_DP, Kind)
+                    'the static rise over the mean of the inlet and outlet static densities
+                    Case pumpsumOutputEnum.pumpsumDH
+                        With JctResults(j)
+                            V = SafeDiv((.PStaticOut - .PStaticIn) * 144, (FluidDensity(.PStaticIn, .TStaticIn) + FluidDensity(.PStaticOut, .TStaticOut)) / 2) : Kind = ValueKindEnum.kLength
+                        End With
+                    Case pumpsumOutputEnum.pumpsumBEP, pumpsumOutputEnum.pumpsumBEPMass, pumpsumOutputEnum.pumpsumPctBEP : V = PumpBEPValue(j, ParamID, Kind)
                     Case pumpsumOutputEnum.pumpsumSpeed : V = JctResults(j).Speed : Kind = ValueKindEnum.kFraction
                     Case pumpsumOutputEnum.pumpsumOverallEff : V = JctResults(j).Efficiency : Kind = ValueKindEnum.kFraction
                     Case pumpsumOutputEnum.pumpsumOverallPower : V = JctResults(j).Power : Kind = ValueKindEnum.kHeatRate
-                    Case pumpsumOutputEnum.pumpsumCompRatio : V = SafeDiv(JctResults(j).PStagOut, JctResults(j).PStagIn)
+                    Case pumpsumOutputEnum.pumpsumCompRatio : V = SafeDiv(JctResults(j).PStagOut, JctResults(j).PStagIn) : Kind = ValueKindEnum.kFraction
                 End Select
+                V = SummaryStepValue(TransObjTypeEnum.TransObjTypePump, j, i, ParamID, TimeStep, V)
             End If
-            If ConvertUnits Then V = ConvertFromSolver(V, Kind, Units)
+            If ConvertUnits And V > GetSpecialOutputFlags(0, True) Then V = ConvertFromSolver(V, Kind, Units)
             Values(i) = V
         Next i
     End Sub
@@ -389,13 +403,18 @@ Partial Module SolveMod
                 Select Case ParamID
                     Case hexsumOutputEnum.hexsumVolumeFlow : V = JctValue(j, JctOutputParameters.OUT_JCT_Q_THRU, Kind)
                     Case hexsumOutputEnum.hexsumMassFlow : V = JctValue(j, JctOutputParameters.OUT_JCT_M_THRU, Kind)
-                    Case hexsumOutputEnum.hexsumDP : V = JctValue(j, JctOutputParameters.OUT_JCT_DPO, Kind)
+                    Case hexsumOutputEnum.hexsumDPo : V = JctValue(j, JctOutputParameters.OUT_JCT_DPO, Kind)
+                    Case hexsumOutputEnum.hexsumDP : V = JctValue(j, JctOutputParameters.OUT_JCT_DP, Kind)
                     Case hexsumOutputEnum.hexsumDH : V = JctValue(j, JctOutputParameters.OUT_JCT_DH, Kind)
-                    Case hexsumOutputEnum.hexsumTIn : V = JctValue(j, JctOutputParameters.OUT_JCT_TO_IN, Kind)
-                    Case hexsumOutputEnum.hexsumTOut : V = JctValue(j, JctOutputParameters.OUT_JCT_TO_OUT, Kind)
+                    Case hexsumOutputEnum.hexsumTIn : V = JctValue(j, JctOutputParameters.OUT_JCT_T_IN, Kind)
+                    Case hexsumOutputEnum.hexsumTOut : V = JctValue(j, JctOutputParameters.OUT_JCT_T_OUT, Kind)
+                    Case hexsumOutputEnum.hexsumDTLoss : V = JctResults(j).TStaticIn - JctResults(j).TStaticOut : Kind = ValueKindEnum.kTempDiff
+                    Case hexsumOutputEnum.hexsumHeatRateIn : V = JctValue(j, JctOutputParameters.OUT_JCT_HEAT_RATE, Kind)
+                    Case hexsumOutputEnum.hexsumSecondFluidInTemp, hexsumOutputEnum.hexsumSecondFluidOutTemp : V = HexSecondStreamT(j, ParamID = hexsumOutputEnum.hexsumSecondFluidOutTemp) : Kind = ValueKindEnum.kTemperature
                 End Select
+                V = SummaryStepValue(TransObjTypeEnum.TransObjTypeHex, j, i, ParamID, TimeStep, V)
             End If
-            If ConvertUnits Then V = ConvertFromSolver(V, Kind, Units)
+            If ConvertUnits And V > GetSpecialOutputFlags(0, True) Then V = ConvertFromSolver(V, Kind, Units)
             Values(i) = V
         Next i
     End Sub

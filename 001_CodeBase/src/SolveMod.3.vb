@@ -89,6 +89,8 @@ Partial Module SolveMod
                 ShowOnOwnPage(.TAB_JunctionOutput, .GRDLST_JunctionOutput(JctType), "TAB_Junctions" & JctType, JunctionTypeText(JctType))
                 .GRDLST_JunctionOutput(JctType).Parent.Tag = CStr(JctType)
             Next JctType
+            ' The compressor/fan, valve, heat exchanger and tank summaries, each on a page of its own.
+            Call FillSummaryTables()
             ' With automatic sizing in use, the pipes' design requirements (with a critical warning for
             ' each one violated, and a caution for each discrete size at the end of its range) and the
             ' sized pipes get pages of their own beside the pipe table.

@@ -1,0 +1,251 @@
+Option Compare Text
+Option Explicit On
+
+''' <summary>
+''' The output window's summaries of the compressors/fans, valves, heat exchangers and tanks, and
+''' the values of theirs that the junction results give only through the solution.
+''' </summary>
+Partial Module SolveMod
+
+    ''' <summary>
+    ''' Fills the output window's summary of each kind of junction in the model (compressors/fans,
+    ''' valves, heat exchangers, tanks; rows as GetMSRowIndexForSummary gives them, RowData the
+    ''' junction's index), each on a page of its own beside the junction tables: its steady summary
+    ''' at the time step shown and, after a time simulation, its transient summary with a row for
+    ''' each written step of each junction (column 0 its time), as the unit change and the quick
+    ''' graph read them. The columns are the output control's (a compressor's behind its results
+    ''' diagram column while that is shown; a summary with none is not shown); names, types and
+    ''' valve states are text.
+    ''' </summary>
+    Private Sub FillSummaryTables()
+        Dim Kinds() As COMPDATA.objtypesEnum = {COMPDATA.objtypesEnum.objtypePumpSummary, COMPDATA.objtypesEnum.objtypePumpTransient, COMPDATA.objtypesEnum.objtypeValveSummary, COMPDATA.objtypesEnum.objtypeValveTransient,
+            COMPDATA.objtypesEnum.objtypeHexSummary, COMPDATA.objtypesEnum.objtypeHexTransient, COMPDATA.objtypesEnum.objtypeTankSummary, COMPDATA.objtypesEnum.objtypeTankTransient}
+        Dim Texts() As String = {"Compressor/Fan Summary", "Compressor/Fan Transient", "Valve Summary", "Valve Transient", "Heat Exchanger Summary", "Heat Exchanger Transient", "Tank Summary", "Tank Transient"}
+        Dim Order() As OutputDisplayStruct = Nothing
+        Dim NumCols As Integer
+        Dim Values() As Double = Nothing
+
+        FORMOutput.SetUpSummaryTables()
+        For Index As Integer = OutputForm.summarygridEnum.summarygridPump To OutputForm.summarygridEnum.summarygridTankTrans
+            Dim Grid As OutputForm.SummaryGrid = FORMOutput.GRDLST_Summary(Index)
+            Dim IsTrans As Boolean = (Index Mod 2 = 0)
+            Dim NumObjs As Integer
+            Dim Objs() As Integer = Nothing
+            Call GetMSRowIndexForSummary(Index, NumObjs, Objs)
+            Call GetDisplayOrderForType(Kinds(Index - 1), NumCols, Order)
+            If Order Is Nothing Then NumCols = 0 Else NumCols = Math.Min(NumCols, Order.GetUpperBound(0))
+            If NumObjs = 0 Or NumCols = 0 Or (IsTrans And OutputTimeStep < 0) Then
+                Grid.Rows = 1
+                If TypeOf Grid.Parent Is C1.Win.C1Command.C1DockingTabPage Then FORMOutput.TAB_JunctionOutput.TabPages.Remove(CType(Grid.Parent, C1.Win.C1Command.C1DockingTabPage))
+                Continue For
+            End If
+            Dim Shift As Integer = If(Index = OutputForm.summarygridEnum.summarygridPump, OutputData.ShowResultsDiagCol, 0)
+            Dim Steps() As Integer = {OutputTimeStep}
+            If IsTrans Then Steps = Enumerable.Range(0, TransientControl.TotalTimeSteps \ TransientControl.Frequency + 1).Select(Function(n) n * TransientControl.Frequency).ToArray()
+
+            With Grid
+                .Rows = NumObjs * Steps.Length + 1
+                .Cols = NumCols + Shift + 1
+                .FixedRows = 1
+                .FixedCols = 1
+                .set_TextMatrix(0, 0, If(IsTrans, "Time" & vbCrLf & "(" & OutputData.TimeFormat & ")", "Jct"))
+                If Shift > 0 Then .set_TextMatrix(0, 1, "Results" & vbCrLf & "Diagram")
+                For i As Integer = 1 To NumObjs
+                    For s As Integer = 0 To Steps.Length - 1
+                        Dim r As Integer = (i - 1) * Steps.Length + 1 + s
+                        .set_TextMatrix(r, 0, If(IsTrans, FORMOutput.CurrentTimeText(Steps(s)), ToSTR(JctObj(Objs(i)).Number)))
+                        .set_RowData(r, Objs(i))
+                    Next s
+                Next i
+                For c As Integer = 1 To NumCols
+                    Order(c).GridColumn = c
+                    Dim ParamID As Integer = Order(c).ParamID
+                    Dim Param As COutputParam = GetOutputParameter(Kinds(Index - 1), ParamID)
+                    Dim Units As String = If(Order(c).OutputDisplayUnits = "None", "", Order(c).OutputDisplayUnits)
+                    .set_TextMatrix(0, c + Shift, Param.HeaderNoUnits & If(Len(Units) > 0, vbCrLf & "(" & Units & ")", ""))
+                    For s As Integer = 0 To Steps.Length - 1
+                        If Not Param.TextOnlyOutput Then Call GetSummaryOutputVars(Index, NumObjs, Objs, Values, ParamID, Units, Steps(s))
+                        For i As Integer = 1 To NumObjs
+                            Dim Cell As String
+                            If Param.TextOnlyOutput Then
+                                Cell = SummaryText(Index, Objs(i), ParamID, Steps(s))
+                            ElseIf Values(i) > GetSpecialOutputFlags(0, True) Then
+                                Cell = FormatNumber(Values(i), OutputData.Digits, TriState.True, TriState.False, TriState.False)
+                            Else
+                                Cell = GetSpecialOutputText(Values(i))
+                            End If
+                            .set_TextMatrix((i - 1) * Steps.Length + 1 + s, c + Shift, Cell)
+                        Next i
+                    Next s
+                Next c
+            End With
+            ShowOnOwnPage(FORMOutput.TAB_JunctionOutput, Grid, "TAB_Summary" & Index, Texts(Index - 1))
+        Next Index
+    End Sub
+
+    ''' <summary>
+    ''' Values of parameter ParamID of summary Index (a summarygridEnum, steady or transient) for
+    ''' the junctions ObjIndex(1..NumObjs) into Values(1..), in Units, at time step TimeStep (-1 the
+    ''' last solution).
+    ''' </summary>
+    Public Sub GetSummaryOutputVars(ByVal Index As Integer, ByVal NumObjs As Integer, ByVal ObjIndex() As Integer, ByRef Values() As Double, ByVal ParamID As Integer, ByVal Units As String, ByVal TimeStep As Integer)
+        Select Case Index
+            Case OutputForm.summarygridEnum.summarygridPump, OutputForm.summarygridEnum.summarygridPumpTrans
+                Call GetPumpSumOutputVars(NumObjs, ObjIndex, Values, ParamID, Units, 0, True, True, TimeStep)
+            Case OutputForm.summarygridEnum.summarygridValve, OutputForm.summarygridEnum.summarygridValveTrans
+                Call GetValveSumOutputVars(NumObjs, ObjIndex, Values, ParamID, Units, 0, True, TimeStep)
+            Case OutputForm.summarygridEnum.summarygridHex, OutputForm.summarygridEnum.summarygridHexTrans
+                Call GetHexSumOutputVars(NumObjs, ObjIndex, Values, ParamID, Units, 0, True, TimeStep)
+            Case OutputForm.summarygridEnum.summarygridTank, OutputForm.summarygridEnum.summarygridTankTrans
+                Call GetTankSumOutputVars(NumObjs, ObjIndex, Values, ParamID, Units, 0, True, TimeStep)
+        End Select
+    End Sub
+
+    ''' <summary>
+    ''' Text of the text-only parameter ParamID of junction j in summary Index: its name, a valve's
+    ''' or tank's type, and a valve's state at time step TimeStep (closed without flow, a control
+    ''' valve that has failed on either side failed open or closed, else open).
+    ''' </summary>
+    Private Function SummaryText(ByVal Index As Integer, ByVal j As Integer, ByVal ParamID As Integer, ByVal TimeStep As Integer) As String
+        Dim Flow() As Double = Nothing
+        Dim IsValve As Boolean = (Index = OutputForm.summarygridEnum.summarygridValve Or Index = OutputForm.summarygridEnum.summarygridValveTrans)
+        Dim IsTank As Boolean = (Index = OutputForm.summarygridEnum.summarygridTank Or Index = OutputForm.summarygridEnum.summarygridTankTrans)
+
+        With JctObj(j)
+            If IsValve And ParamID = valvesumOutputEnum.valvesumType Then Return JunctionTypeText(.JctType)
+            If IsTank And ParamID = tanksumOutputEnum.TanksumType Then Return GetTankTypeText(.JTank.TankType)
+            If IsValve And ParamID = valvesumOutputEnum.valvesumState Then
+                Call GetValveSumOutputVars(1, {0, j}, Flow, valvesumOutputEnum.valvesumMassFlow, "", 0, False, TimeStep)
+                Dim State As String = If(Flow(1) > 0, "Open", "Closed")
+                If .JctType = JunctionTypeEnum.CONTROL_VALVE AndAlso .JControlValve.SolverFailureState > 0 Then State = "Failed " & State
+                Return State
+            End If
+            If ParamID = SummaryNameID(Index) Then Return .Name
+        End With
+        Return ""
+    End Function
+
+    ''' <summary>The parameter ID of the junction name in summary Index.</summary>
+    Private Function SummaryNameID(ByVal Index As Integer) As Integer
+        Select Case Index
+            Case OutputForm.summarygridEnum.summarygridPump, OutputForm.summarygridEnum.summarygridPumpTrans : Return pumpsumOutputEnum.pumpsumName
+            Case OutputForm.summarygridEnum.summarygridValve, OutputForm.summarygridEnum.summarygridValveTrans : Return valvesumOutputEnum.valvesumName
+            Case OutputForm.summarygridEnum.summarygridHex, OutputForm.summarygridEnum.summarygridHexTrans : Return hexsumOutputEnum.hexsumName
+        End Select
+        Return tanksumOutputEnum.TanksumName
+    End Function
+
+    ''' <summary>
+    ''' Summary value V of junction j (row i of its summary) for ParamID at time step TimeStep of
+    ''' the transient output file of its kind ObjType, as GetJctOutputVars takes a junction's: V for
+    ''' the last solution (TimeStep -1) or where the file doesn't hold the parameter.
+    ''' </summary>
+    Private Function SummaryStepValue(ByVal ObjType As TransObjTypeEnum, ByVal j As Integer, ByVal i As Integer, ByVal ParamID As Integer, ByVal TimeStep As Integer, ByVal V As Double) As Double
+        If TimeStep < 0 Then Return V
+        If Not TransOutFile.FileIsOpen Then TransOutFile.OpenFile(False, -1, False)
+        If Not TransOutFile.HoldsParameter(ObjType, ParamID) Then Return V
+        Return TransientStepValue(ObjType, TransOutFile.GetObjIndexFromTag(ObjType, JctObj(j).Number, i), ParamID, TimeStep, V)
+    End Function
+
+    ''' <summary>
+    ''' Flow area (ft2) at which Mdot (lbm/sec) would be sonic, expanded isentropically from the
+    ''' stagnation state P0 (psia), T0 (deg. R): Mdot / (rho* a*) at T* = 2 T0 / (k + 1) and
+    ''' P* = P0 (2 / (k + 1))^(k / (k - 1)), a* = sqrt(k P* gc / rho*).
+    ''' </summary>
+    Private Function SonicArea(ByVal Mdot As Double, ByVal P0 As Double, ByVal T0 As Double) As Double
+        Dim TStar As Double = 2 * T0 / (FluidGamma + 1)
+        Dim PStar As Double = P0 * (2 / (FluidGamma + 1)) ^ (FluidGamma / (FluidGamma - 1))
+        Dim RhoStar As Double = FluidDensity(PStar, TStar)
+
+        If PStar <= 0 Or RhoStar <= 0 Then Return 0
+        Return Mdot / (RhoStar * Math.Sqrt(FluidGamma * PStar * 144 * GC / RhoStar))
+    End Function
+
+    ''' <summary>
+    ''' Operating K of valve junction j, referenced to the area of its loss (JctLossArea): for a
+    ''' control valve passing flow the K of its solved stagnation pressure drop over the dynamic
+    ''' pressure at its inlet, as StoreResults takes a loss given as a law of the flow; for any
+    ''' other valve its solved K.
+    ''' </summary>
+    Private Function ValveOperatingK(ByVal j As Integer) As Double
+        With JctResults(j)
+            If JctObj(j).JctType = JunctionTypeEnum.CONTROL_VALVE And .MdotThru > 0 Then Return Math.Abs(.PStagIn - .PStagOut) * 144 * 2 * .RhoIn * GC * (JctLossArea(j) / .MdotThru) ^ 2
+            Return .K
+        End With
+    End Function
+
+    ''' <summary>
+    ''' Operating Cv of valve junction j from its operating K, the inverse of K = 891 d^4 / Cv^2
+    ''' (JunctionLossK, d in inches of the area of its loss): 0 without flow, N/A for no loss.
+    ''' </summary>
+    Private Function ValveOperatingCv(ByVal j As Integer) As Double
+        Dim K As Double = ValveOperatingK(j)
+        Dim dIn As Double = Math.Sqrt(4 * JctLossArea(j) / Math.PI) * 12
+
+        If JctResults(j).MdotThru <= 0 Then Return 0
+        If K <= 0 Then Return GetSpecialOutputFlags(3)
+        Return Math.Sqrt(891.0# / K) * dIn * dIn
+    End Function
+
+    ''' <summary>
+    ''' Percent open of valve junction j: a control valve's from its operating Cv by its open
+    ''' percentage data (GetOpenPctFromCV; Kv for a Kv table), a valve's that takes its Cv from its
+    ''' open percent table its solver percent open; N/A for the others and without data.
+    ''' </summary>
+    Friend Function ValveOpenPercent(ByVal j As Integer) As Double
+        Dim Cv As Single
+
+        Select Case JctObj(j).JctType
+            Case JunctionTypeEnum.CONTROL_VALVE
+                Cv = CSng(ValveOperatingCv(j))
+                If JctObj(j).JControlValve.LossType = 7 And Cv > 0 Then Cv = Cv_To_Kv(Cv)
+                Return JctObj(j).JControlValve.GetOpenPctFromCV(Cv)
+            Case JunctionTypeEnum.VALVE
+                If JctObj(j).JValve.CvKvFromTable = 1 Then Return JctObj(j).JValve.OpenPctSolver
+        End Select
+        Return GetSpecialOutputFlags(3)
+    End Function
+
+    ''' <summary>
+    ''' Best efficiency point of compressor station j (N/A for a curve with none): its curve's BEP
+    ''' flow (BEP_Flow, in the curve's flow units at its speed) at the station's speed and pumps in
+    ''' parallel, as PumpEfficiency reads the curve; as a volumetric flow at its inlet density
+    ''' (pumpsumBEP), a mass flow (pumpsumBEPMass) or the station's flow as a fraction of it
+    ''' (pumpsumPctBEP).
+    ''' </summary>
+    Private Function PumpBEPValue(ByVal j As Integer, ByVal ParamID As Integer, ByRef Kind As ValueKindEnum) As Double
+        Dim Pump As CJctPump = JctObj(j).JPump
+        Dim Mass As Double
+
+        If Pump.BEP_Flow <= 0 Then Return GetSpecialOutputFlags(3)
+        With JctResults(j)
+            Mass = Pump.BEP_Flow * Pump.NumberParallelPumps * If(.Speed > 0, .Speed, 1)
+            If Pump.FlowType = 1 Then Mass = Mass / Convert_from_lbm_s(Pump.FlowUnits) Else Mass = Mass / Convert_From_CFS(Pump.FlowUnits) * .RhoIn
+            Select Case ParamID
+                Case pumpsumOutputEnum.pumpsumBEP : Kind = ValueKindEnum.kVolFlow : Return SafeDiv(Mass, .RhoIn)
+                Case pumpsumOutputEnum.pumpsumBEPMass : Kind = ValueKindEnum.kMassFlow : Return Mass
+            End Select
+            Kind = ValueKindEnum.kFraction
+            Return SafeDiv(.MdotThru, Mass)
+        End With
+    End Function
+
+    ''' <summary>
+    ''' Inlet (Outlet False) or outlet stagnation temperature (deg. R) of the second stream of heat
+    ''' exchanger j, for the types that exchange heat with one: its outlet gives up the heat the
+    ''' system's stream takes, T2 - Q / (mdot2 cp2); N/A for the other types.
+    ''' </summary>
+    Private Function HexSecondStreamT(ByVal j As Integer, ByVal Outlet As Boolean) As Double
+        Dim Kind As ValueKindEnum
+
+        With JctObj(j).JHeatExch
+            Select Case .HexType
+                Case HexEnum.HexParallelFlow To HexEnum.HexShellOnePassTubeTwoPass, HexEnum.HexShellTwoPassTubeFourPass
+                    If Not Outlet Then Return .SecondInletTempSolver
+                    Return .SecondInletTempSolver - SafeDiv(JctValue(j, JctOutputParameters.OUT_JCT_HEAT_RATE, Kind), .SecondFlowRateSolver * .SecondSpecificHeatSolver)
+            End Select
+        End With
+        Return GetSpecialOutputFlags(3)
+    End Function
+
+End Module

@@ -1,0 +1,176 @@
+' The output window's compressor/fan, valve, heat exchanger and tank summaries after a run, and
+' the jobs that read them: a control valve's percent open, the design alerts and the Excel link.
+Public Class OutputSummaryTests
+    Implements IDisposable
+
+    Public Sub New()
+        OpenMainWindow()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        XTSEnabled = False
+        TransOutFile.CloseFile(False)
+        CloseMainWindow()
+    End Sub
+
+    ''' <summary>
+    ''' Junctions of the types Types, tagged 1, 2, ... from left to right, joined in that order by
+    ''' pipes 1, 2, ... of LengthsFt and inside diameter IDFt, with air; the assigned pressures at 68
+    ''' deg. F.
+    ''' </summary>
+    Private Shared Sub BuildLine(ByVal Types() As JunctionTypeEnum, ByVal LengthsFt() As Single, Optional ByVal IDFt As Single = 0.15)
+        Dim Api As New AFTAPI.AFTAPIService
+        For k As Integer = 1 To Types.Length
+            Assert.Equal("", Api.AFTAPIAddJctByCoords(Types(k - 1), k, 100 + 150 * (k - 1), 100))
+            If k > 1 Then Assert.Equal("", Api.AFTAPIAddPipe(k - 1, k - 1, k))
+        Next
+        AutoConnectAll(False)
+        For p As Integer = 1 To Types.Length - 1
+            With PipeObj(PipeIndexFromTag(p))
+                .LengthUnits = "feet" : .AddLengthSegment(LengthsFt(p - 1)) : .IDUnits = "feet" : .ID = IDFt : .IsPipeDefined(True)
+            End With
+        Next
+        For Each Jct As CJctCommon In JctObj.Skip(1).Where(Function(j) j IsNot Nothing AndAlso j.JctType = JunctionTypeEnum.PRESSURE_KNOWN)
+            Jct.JPresKnown.PressureUnits = "psia" : Jct.JPresKnown.Temperature = 68 : Jct.JPresKnown.TemperatureUnits = "deg. F"
+        Next
+        ReDim SystemData.ProjectFluid(1)
+        SystemData.ProjectFluid(1) = New CFluid
+        SystemData.ProjectFluid(1).FluidName = "air"
+        SystemData.NumberOfProjectFluids = 1
+    End Sub
+
+    ''' <summary>Opens the property window of junction Tag from the workspace; Act fills it and presses OK.</summary>
+    Private Shared Sub SetInWindow(Of T As Form)(ByVal Tag As Integer, ByVal Act As Action(Of T))
+        Dialogs.Answer(Of T)(Act)
+        FORMWorkspace.WorkspaceJctIndex = JctIndexFromTag(Tag)
+        OpenSpecWindow()
+    End Sub
+
+    ''' <summary>Every junction defined and the checklist updated, as the windows' OK buttons leave them.</summary>
+    Private Shared Sub ModelDefined()
+        For j As Integer = 1 To MaxJctIndex
+            Assert.True(JctObj(j).IsJctDefined(False, False))
+        Next
+        SetModelStatus(False, True, False)
+    End Sub
+
+    ''' <summary>
+    ''' Air at 68 deg. F from an assigned pressure of 24 psia (J1) through a compressor (J2, a fixed
+    ''' rise of 5 psid, 80 % efficient), a valve (J3, Cv 25), a counter-flow heat exchanger (J4, K 4,
+    ''' 2 ft2 at U 60 Btu/hr-ft2-R, a second stream of 0.2 lbm/s of cp 0.9 Btu/lbm-R in at 350 deg.
+    ''' F) and a pressure reducing valve (J5, 19 psia) into a tank at 18 psia (J6); pipes of 0.15 ft,
+    ''' 20 ft but the last, 150 ft.
+    ''' </summary>
+    Private Shared Sub BuildChainModel()
+        BuildLine({JunctionTypeEnum.PRESSURE_KNOWN, JunctionTypeEnum.PUMP, JunctionTypeEnum.VALVE, JunctionTypeEnum.HEAT_EXCH, JunctionTypeEnum.CONTROL_VALVE, JunctionTypeEnum.TANK}, {20, 20, 20, 20, 150})
+        JctObj(JctIndexFromTag(1)).JPresKnown.Pressure = 24
+        ' What the compressor, valve and control valve windows' OK leave.
+        With JctObj(JctIndexFromTag(2)).JPump
+            .PumpType = 4 : .DesignFlowHead = 5 : .DesignFlowHeadUnits = "psid"
+            .ThermalEffType = 2 : .NominalEfficiencyUnits = "Percent" : .NominalEfficiency = 80
+        End With
+        With JctObj(JctIndexFromTag(3)).JValve
+            .LossType = 0 : .LossValueUser = 25
+        End With
+        With JctObj(JctIndexFromTag(5)).JControlValve
+            .ValveType = 0 : .ControlType = 1 : .ControlValue = 19 : .ControlUnits = "psia" : .Stagnation = 0 : .LossType = -1
+        End With
+        SetInWindow(Of TankForm)(6, Sub(f)
+                                        Change_ComboBox_ListIndex(f.CMB_TankPressureUnits, "psia", False, False, False)
+                                        f.TXT_TankPressure.Text = "18"
+                                        Change_ComboBox_ListIndex(f.CMB_TankTemperatureUnits, "deg. F", False, False, False)
+                                        f.TXT_TankTemperature.Text = "68"
+                                        f.BTN_OK.PerformClick()
+                                    End Sub)
+        SetInWindow(Of HexForm)(4, Sub(f)
+                                       f.OPT_Loss_KConstant.Checked = True
+                                       f.TXT_Loss.Text = "4"
+                                       f.CMB_HeatExchangerType.SelectedIndex = f.CMB_HeatExchangerType.AFTListGetIndex(HexEnum.HexCounterFlow)
+                                       f.TXT_Thermal_HeatTransferArea.Text = "2"
+                                       f.CMB_ThermalUnits_HeatTransferArea.Text = "feet2"
+                                       f.TXT_Thermal_OverallHeatTransfer.Text = "60"
+                                       f.CMB_ThermalUnits_OverallHeatTransfer.Text = "Btu/hr-ft2-R"
+                                       f.TXT_Thermal_FlowRate.Text = "0.2"
+                                       f.CMB_ThermalUnits_FlowRate.Text = "lbm/sec"
+                                       f.TXT_Thermal_SpecificHeat.Text = "0.9"
+                                       f.CMB_ThermalUnits_SpecificHeat.Text = "Btu/lbm-R"
+                                       f.TXT_Thermal_InletTemperature.Text = "350"
+                                       f.CMB_ThermalUnits_InletTemperature.Text = "deg. F"
+                                       f.BTN_OK.PerformClick()
+                                   End Sub)
+        ModelDefined()
+    End Sub
+
+    ''' <summary>The number in the cell of junction JctTag's row and the column headed Header (its first line).</summary>
+    Private Shared Function Cell(ByVal Grid As RENVEVIAGrid, ByVal JctTag As Integer, ByVal Header As String) As Double
+        Dim Row As Integer = Enumerable.Range(1, Grid.Rows - 1).First(Function(r) CInt(Grid.RowData(r)) = JctIndexFromTag(JctTag))
+        Return CDbl(Grid.TextMatrix(Row, Enumerable.Range(1, Grid.Cols - 1).First(Function(c) Grid.TextMatrix(0, c).Split(CChar(vbCr))(0) = Header)))
+    End Function
+
+    ' Hand solution (isothermal flow in each pipe at its gas's temperature, Colebrook smooth, air R
+    ' 53.353, k 1.4, cp 0.23997, Sutherland viscosity; junction losses K G^2 / (2 rho_in gc)), the
+    ' flow set by the last pipe, 19 to 18 psia at the heat exchanger's outlet temperature:
+    ' 0.096412 lbm/s. Compressor 23.9314 -> 28.9314 psia, r = 1.20893, outlet T1 (1 + (r^(0.4/1.4)
+    ' - 1) / 0.8) = 564.413 R; static pressures at the pipe ends (isentropic, M from the mass flux)
+    ' 23.9050 and 28.9080: dP Static 5.00303 psid. Valve K = 891 d^4 / Cv^2 = 14.9654 (d 1.8 in);
+    ' its inlet 28.8700 psia, 564.413 R: sonic area mdot sqrt(R T0 / (k gc)) / P0 x 1.2^3 =
+    ' 0.0010362 ft2. Heat exchanger (e-NTU, counter-flow): C = 0.023136 and 0.18 Btu/s-R, NTU
+    ' 1.4407, effectiveness 0.74063, Q = 4.2118 Btu/s, second stream out 350 - Q / 0.18 = 326.60
+    ' deg. F; static drop 28.4349 - 28.3327 = 0.10215 psid. The pressure reducing valve from
+    ' 28.2782 to 19 psia at 746.461 R: K = dP 2 rho gc (A / mdot)^2 = 295.32, Cv = 5.6278.
+    <Fact>
+    Public Sub SummaryTablesShowTheirDefaultColumnsWithTheHandValues()
+        BuildChainModel()
+        ' The output control's number of digits.
+        OutputData.Digits = 6
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.Empty(Dialogs.Messages)
+        Dim Pages = FORMOutput.TAB_JunctionOutput.TabPages.Cast(Of C1.Win.C1Command.C1DockingTabPage)().Select(Function(p) p.Text).ToList()
+        Assert.Equal({"Compressor/Fan Summary", "Valve Summary", "Heat Exchanger Summary", "Tank Summary"}, Pages.Where(Function(p) p.EndsWith("Summary")))
+        With FORMOutput
+            Dim Pump As RENVEVIAGrid = .GRDLST_Summary(OutputForm.summarygridEnum.summarygridPump)
+            Dim Valve As RENVEVIAGrid = .GRDLST_Summary(OutputForm.summarygridEnum.summarygridValve)
+            Dim Hex As RENVEVIAGrid = .GRDLST_Summary(OutputForm.summarygridEnum.summarygridHex)
+            Dim Tank As RENVEVIAGrid = .GRDLST_Summary(OutputForm.summarygridEnum.summarygridTank)
+            Assert.InRange(Cell(Pump, 2, "dP Stag."), 4.999, 5.001)
+            Assert.InRange(Cell(Pump, 2, "dP Static"), 5.00303 - 0.0005, 5.00303 + 0.0005)
+            Assert.InRange(Cell(Pump, 2, "Comp. Ratio"), 120.893 - 0.005, 120.893 + 0.005)
+            Assert.InRange(Cell(Valve, 3, "K"), 14.9654 - 0.0001, 14.9654 + 0.0001)
+            Assert.InRange(Cell(Valve, 3, "Cv"), 24.9999, 25.0001)
+            Assert.InRange(Cell(Valve, 3, "Cv Est."), 24.9999, 25.0001)
+            Assert.InRange(Cell(Valve, 5, "K"), 295.32 * 0.999, 295.32 * 1.001)
+            Assert.InRange(Cell(Valve, 5, "Cv"), 5.6278 * 0.999, 5.6278 * 1.001)
+            Assert.InRange(Cell(Hex, 4, "Heat Rate In"), 4.2118 * 0.999, 4.2118 * 1.001)
+            Assert.InRange(Cell(Hex, 4, "T Stag 2nd Inlet"), 349.999, 350.001)
+            Assert.InRange(Cell(Hex, 4, "T Stag 2nd Outlet"), 326.6 - 0.05, 326.6 + 0.05)
+            Assert.InRange(Cell(Hex, 4, "dP Static"), 0.10215 * 0.99, 0.10215 * 1.01)
+            Assert.InRange(Cell(Tank, 6, "Net Mass Flow"), 0.096412 * 0.999, 0.096412 * 1.001)
+            Assert.InRange(Cell(.GRDLST_JunctionOutput(0), 3, "Sonic Area"), 0.0010362 * 0.995, 0.0010362 * 1.005)
+        End With
+    End Sub
+
+    ' A double-click on the heading of the compressor summary's dP Stag. column (behind its results
+    ' diagram column) opens the unit change, where kPa shows the chain model's 5 psid rise as
+    ' 5 x 6.894757 = 34.474 kPa.
+    <Fact>
+    Public Sub UnitChangeOfACompressorSummaryColumn()
+        BuildChainModel()
+        FORMMDI.MNU_AnalysisRun()
+        Dim Grid As RENVEVIAGrid = FORMOutput.GRDLST_Summary(OutputForm.summarygridEnum.summarygridPump)
+        Dim Col As Integer = Enumerable.Range(1, Grid.Cols - 1).First(Function(c) Grid.TextMatrix(0, c).StartsWith("dP Stag."))
+        Dialogs.Answer(Of UnitChangeForm)(Sub(f)
+                                              f.LST_Units.SelectedIndex = f.LST_Units.FindStringExact("kPa")
+                                              f.BTN_OK.PerformClick()
+                                          End Sub)
+        ' The press on the heading, as the grid's mouse-down handler keeps it, then the double-click.
+        Grid.MouseDownRow = 0 : Grid.MouseDownCol = Col
+        GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Grid, {EventArgs.Empty})
+        Assert.Empty(Dialogs.Messages)
+        Assert.EndsWith("(kPa)", Grid.TextMatrix(0, Col))
+        Assert.InRange(CDbl(Grid.TextMatrix(1, Col)), 34.474 - 0.005, 34.474 + 0.005)
+    End Sub
+
+End Class
