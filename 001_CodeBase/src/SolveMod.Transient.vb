@@ -157,7 +157,8 @@ Partial Module SolveMod
     ''' inlet or outlet, or its mass flow; the static or stagnation pressure difference across a
     ''' junction or between two pipes' locations; a spray's outflow; a tank's pressure; a
     ''' compressor's speed, a fraction of its curve's; a valve's percent open, OpenPctSolver as a
-    ''' fraction) compared with EventValueSolver by the event's operator (Equal To within 0.1 %).
+    ''' fraction, a control valve's from its operating Cv, ValveOpenPercent) compared with
+    ''' EventValueSolver by the event's operator (Equal To within 0.1 %).
     ''' An event on a check, relief or control valve's state holds when the valve is in the state
     ''' that the event frame stored in EventValueSolver (ValveOpen): 0 open, 1 closed, 3 opened
     ''' and 4 closed since the last step.
@@ -198,8 +199,11 @@ Partial Module SolveMod
                     If Obj <= 0 Then Return False
                     Value = JctResults(Obj).Speed
                 Case eventEnum.eventValvePercentOpen
-                    If Obj <= 0 OrElse JctObj(Obj).JctType <> JunctionTypeEnum.VALVE Then Return False
-                    Value = JctObj(Obj).JValve.OpenPctSolver / 100
+                    If Obj <= 0 OrElse (JctObj(Obj).JctType <> JunctionTypeEnum.VALVE And JctObj(Obj).JctType <> JunctionTypeEnum.CONTROL_VALVE) Then Return False
+                    Value = If(JctObj(Obj).JctType = JunctionTypeEnum.VALVE, JctObj(Obj).JValve.OpenPctSolver, ValveOpenPercent(Obj))
+                    'a control valve without open percentage data has none
+                    If Value <= GetSpecialOutputFlags(0, True) Then Return False
+                    Value = Value / 100
                 Case eventEnum.eventCheckValve, eventEnum.eventReliefValve, eventEnum.eventControlValve
                     If Obj <= 0 Then Return False
                     Select Case CInt(.EventValueSolver(n))

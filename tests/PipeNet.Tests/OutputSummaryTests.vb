@@ -152,6 +152,64 @@ Public Class OutputSummaryTests
         End With
     End Sub
 
+    ' Air at 68 deg. F from J1 (20 psia) through pipe 1, a flow control valve J2 (0.1 lbm/s, its
+    ' open percentage data 0 % at Cv 0 and 100 % at Cv 40, entered in its window) and pipe 2 to J3,
+    ' whose pressure rises from 14.7 psia at 0 s to 17.2 psia at 1 s; pipes of 0.1 ft, 50 ft. J1's
+    ' table (20 psia, 21 psia 0.1 s later) starts when J2 is at least 50 % open. Hand (isothermal
+    ' pipes, Colebrook smooth, Sutherland): the valve's inlet stays at 18.3813 psia; its outlet is
+    ' 16.6975, 16.9164, 17.1363, 17.3570, 17.5786 psia at 0 to 0.4 s, K = dP 2 rho gc (A / mdot)^2
+    ' = 9.049, 7.872, 6.691, 5.504, 4.314, Cv = sqrt(891 / K) d^2 (d 1.2 in) = 14.289, 15.320,
+    ' 16.617, 18.321, 20.696: 35.7, 38.3, 41.5, 45.8, 51.7 % open. The event holds at 0.4 s, so J1
+    ' is at 21 psia from 0.5 s.
+    <Fact>
+    Public Sub ControlValvePercentOpenStartsAnEventTable()
+        XTSEnabled = True
+        BuildLine({JunctionTypeEnum.PRESSURE_KNOWN, JunctionTypeEnum.CONTROL_VALVE, JunctionTypeEnum.PRESSURE_KNOWN}, {50, 50}, 0.1)
+        For Each Tag As Integer In {1, 3}
+            With JctObj(JctIndexFromTag(Tag)).JPresKnown
+                .Pressure = If(Tag = 1, 20.0!, 14.7!)
+                .ClearAllTransientData(0)
+                .TransientData(0).AddXYData(0, .Pressure, 1, 0, False)
+                .TransientData(0).AddXYData(If(Tag = 1, 0.1!, 1.0!), If(Tag = 1, 21.0!, 17.2!), 1, 0, False)
+                .TransientData(0).YUnits(1) = "psia"
+            End With
+        Next
+        ' What the control valve window's OK leaves for a flow control valve of 0.1 lbm/s, no loss.
+        With JctObj(JctIndexFromTag(2)).JControlValve
+            .ValveType = 2 : .ControlType = 1 : .ControlValue = 0.1 : .ControlUnits = "lbm/sec" : .LossType = -1
+        End With
+        SetInWindow(Of ControlValveForm)(2, Sub(f)
+                                                For Each Cell As String() In {New String() {"1", "1", "0"}, New String() {"1", "2", "0"}, New String() {"2", "1", "100"}, New String() {"2", "2", "40"}}
+                                                    f.GRD_PctOpen.TextMatrix(CInt(Cell(0)), CInt(Cell(1))) = Cell(2)
+                                                Next
+                                                f.BTN_OK.PerformClick()
+                                            End Sub)
+        ' The control valve is the first junction the event frame offers.
+        SetInWindow(Of PressureJctForm)(1, Sub(f)
+                                               f.OPT_StartTransient_Single.Checked = True
+                                               f.CMB_EventParameter_FirstEvent.SelectedIndex = f.CMB_EventParameter_FirstEvent.FindStringExact("Valve Open Percent")
+                                               f.CMB_EventOperator_FirstEvent.SelectedIndex = f.CMB_EventOperator_FirstEvent.FindStringExact("Greater Than or Equal To")
+                                               f.TXT_EventValue_FirstEvent.Text = "50"
+                                               f.BTN_OK.PerformClick()
+                                           End Sub)
+        ModelDefined()
+        FORMMDI.AnalysisType = analysisTypeEnum.analysisTypeTransientXTS
+        With TransientControl
+            .StartTime = 0 : .StopTime = 0.6 : .TimeStep = 0.1 : .Frequency = 1
+        End With
+        FORMMDI(ChecklistEnum.checkListTransientControl) = True
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.Empty(Dialogs.Messages)
+        Dim NumPoints As Integer
+        Dim Pressures() As Single = Nothing
+        Dim Times() As Single = Nothing
+        TransOutFile.OpenFile(False, -1, False)
+        TransOutFile.GetRangeValues(TransObjTypeEnum.TransObjTypePipe, PipeIndexFromTag(1), PipeOutputParameters.OUT_PIPE_PO_IN, NumPoints, Pressures, 0, 1, -1, -1, "None", True, False, Times)
+        Assert.Equal({20.0!, 20, 20, 20, 20, 21, 21}, Pressures.Skip(1).Take(NumPoints).Select(Function(P) CSng(Math.Round(P, 3))))
+    End Sub
+
     ' A double-click on the heading of the compressor summary's dP Stag. column (behind its results
     ' diagram column) opens the unit change, where kPa shows the chain model's 5 psid rise as
     ' 5 x 6.894757 = 34.474 kPa.
