@@ -839,29 +839,29 @@ Public Class DesignAlertMgrFrm
                 If OPT_DisplayPipes_Selected.Checked Then
                     RemoveListBoxUnselectedItems(LST_ShowPipesJcts)
                 Else
-                    LoadJctsIntoListAndSelect(COMPDATA.ItemType.Compressor)
+                    LoadJctsIntoListAndSelect(JunctionTypeEnum.PUMP)
                 End If
             Case COMPDATA.objtypesEnum.objtypeValveSummary
                 If OPT_DisplayPipes_Selected.Checked Then
                     RemoveListBoxUnselectedItems(LST_ShowPipesJcts)
                 Else
-                    LoadJctsIntoListAndSelect(COMPDATA.ItemType.Valve)
-                    LoadJctsIntoListAndSelect(COMPDATA.ItemType.Orifice)
-                    LoadJctsIntoListAndSelect(COMPDATA.ItemType.PressureRegulator)
-                    LoadJctsIntoListAndSelect(COMPDATA.ItemType.GravityValve)
-                    LoadJctsIntoListAndSelect(COMPDATA.ItemType.EmergencyShutoffValve)
+                    LoadJctsIntoListAndSelect(JunctionTypeEnum.VALVE)
+                    LoadJctsIntoListAndSelect(JunctionTypeEnum.CONTROL_VALVE)
+                    LoadJctsIntoListAndSelect(JunctionTypeEnum.CHECK_VALVE)
+                    LoadJctsIntoListAndSelect(JunctionTypeEnum.RELIEF_VALVE)
+                    LoadJctsIntoListAndSelect(JunctionTypeEnum.THREE_WAY_VALVE)
                 End If
             Case COMPDATA.objtypesEnum.objtypeHexSummary
                 If OPT_DisplayPipes_Selected.Checked Then
                     RemoveListBoxUnselectedItems(LST_ShowPipesJcts)
                 Else
-                    LoadJctsIntoListAndSelect(COMPDATA.ItemType.Exchanger)
+                    LoadJctsIntoListAndSelect(JunctionTypeEnum.HEAT_EXCH)
                 End If
             Case COMPDATA.objtypesEnum.objtypeTankSummary
                 If OPT_DisplayPipes_Selected.Checked Then
                     RemoveListBoxUnselectedItems(LST_ShowPipesJcts)
                 Else
-                    LoadJctsIntoListAndSelect(COMPDATA.ItemType.Tank)
+                    LoadJctsIntoListAndSelect(JunctionTypeEnum.TANK)
                 End If
             Case COMPDATA.objtypesEnum.objtypeForceSet
                 If OPT_DisplayPipes_Selected.Checked Then
@@ -897,7 +897,7 @@ Public Class DesignAlertMgrFrm
     End Sub
 
     ''' <summary> Loads junctions into listbox and checks those items that are currently in the design alert</summary>
-    ''' <param name="JType">The COMPDATA.ItemType to load.</param>
+    ''' <param name="JType">The junction type to load (0 for all).</param>
     Private Sub LoadJctsIntoListAndSelect(ByVal JType As Integer)
 
         LoadFlag = True
@@ -1205,18 +1205,25 @@ Public Class DesignAlertMgrFrm
                 Case COMPDATA.objtypesEnum.objtypeJct
                     LBL_PipeCount.Text = BuildSelectedItemCountDescription(LST_ShowPipesJcts, MaxJctIndex, "Selected:")
                 Case COMPDATA.objtypesEnum.objtypePumpSummary
-                    LBL_PipeCount.Text = BuildSelectedItemCountDescription(LST_ShowPipesJcts, COMPDATA.NumberOfComponentTypes(COMPDATA.ItemType.Compressor), "Selected:")
+                    LBL_PipeCount.Text = BuildSelectedItemCountDescription(LST_ShowPipesJcts, COMPDATA.NumberOfComponentTypes(JunctionTypeEnum.PUMP), "Selected:")
                 Case COMPDATA.objtypesEnum.objtypeValveSummary
-                    LBL_PipeCount.Text = BuildSelectedItemCountDescription(LST_ShowPipesJcts, COMPDATA.NumberOfComponentTypes(COMPDATA.ItemType.Valve), "Selected:")
+                    LBL_PipeCount.Text = BuildSelectedItemCountDescription(LST_ShowPipesJcts, NumberOfSummaryValves(), "Selected:")
                 Case COMPDATA.objtypesEnum.objtypeHexSummary
-                    LBL_PipeCount.Text = BuildSelectedItemCountDescription(LST_ShowPipesJcts, COMPDATA.NumberOfComponentTypes(COMPDATA.ItemType.Exchanger), "Selected:")
+                    LBL_PipeCount.Text = BuildSelectedItemCountDescription(LST_ShowPipesJcts, COMPDATA.NumberOfComponentTypes(JunctionTypeEnum.HEAT_EXCH), "Selected:")
                 Case COMPDATA.objtypesEnum.objtypeTankSummary
-                    LBL_PipeCount.Text = BuildSelectedItemCountDescription(LST_ShowPipesJcts, COMPDATA.NumberOfComponentTypes(COMPDATA.ItemType.Tank), "Selected:")
+                    LBL_PipeCount.Text = BuildSelectedItemCountDescription(LST_ShowPipesJcts, COMPDATA.NumberOfComponentTypes(JunctionTypeEnum.TANK), "Selected:")
                 Case COMPDATA.objtypesEnum.objtypeForceSet
 
             End Select
         End If
     End Sub
+    ''' <summary>The number of valves in the valve summary, whose rows GetMSRowIndexForSummary gives.</summary>
+    Private Function NumberOfSummaryValves() As Integer
+        Dim NumRows As Integer
+        Dim Rows() As Integer = Nothing
+        Call GetMSRowIndexForSummary(OutputForm.summarygridEnum.summarygridValve, NumRows, Rows)
+        Return NumRows
+    End Function
     Private Sub FillObjList(ByVal LocalObjType As COMPDATA.objtypesEnum)
 
         LoadFlag = True
@@ -1237,26 +1244,26 @@ Public Class DesignAlertMgrFrm
                 FRA_ShowPipes.Text = "Junctions in Design Alert"
             Case COMPDATA.objtypesEnum.objtypePumpSummary
                 ListObjType = COMPDATA.objtypesEnum.objtypePumpSummary
-                Call LoadJctsIntoList(LST_ShowPipesJcts, COMPDATA.ItemType.Compressor, False, 0, False, False, True, False)
+                Call LoadJctsIntoList(LST_ShowPipesJcts, JunctionTypeEnum.PUMP, False, 0, False, False, True, False)
                 PIC_ObjType.Image = My.Resources.ocPumps32
                 FRA_ShowPipes.Text = "Compressors/Fans in Design Alert"
             Case COMPDATA.objtypesEnum.objtypeValveSummary
                 ListObjType = COMPDATA.objtypesEnum.objtypeValveSummary
-                Call LoadJctsIntoList(LST_ShowPipesJcts, COMPDATA.ItemType.Valve, False, 0, False, False, True, True)
-                Call LoadJctsIntoList(LST_ShowPipesJcts, COMPDATA.ItemType.GravityValve, False, 0, False, False, False, True)
-                Call LoadJctsIntoList(LST_ShowPipesJcts, COMPDATA.ItemType.Orifice, False, 0, False, False, False, True)
-                Call LoadJctsIntoList(LST_ShowPipesJcts, COMPDATA.ItemType.PressureRegulator, False, 0, False, False, False, True)
-                Call LoadJctsIntoList(LST_ShowPipesJcts, COMPDATA.ItemType.EmergencyShutoffValve, False, 0, False, False, False, True)
+                Call LoadJctsIntoList(LST_ShowPipesJcts, JunctionTypeEnum.VALVE, False, 0, False, False, True, True)
+                Call LoadJctsIntoList(LST_ShowPipesJcts, JunctionTypeEnum.CONTROL_VALVE, False, 0, False, False, False, True)
+                Call LoadJctsIntoList(LST_ShowPipesJcts, JunctionTypeEnum.CHECK_VALVE, False, 0, False, False, False, True)
+                Call LoadJctsIntoList(LST_ShowPipesJcts, JunctionTypeEnum.RELIEF_VALVE, False, 0, False, False, False, True)
+                Call LoadJctsIntoList(LST_ShowPipesJcts, JunctionTypeEnum.THREE_WAY_VALVE, False, 0, False, False, False, True)
                 PIC_ObjType.Image = My.Resources.ocValve32
                 FRA_ShowPipes.Text = "Valves in Design Alert"
             Case COMPDATA.objtypesEnum.objtypeHexSummary
                 ListObjType = COMPDATA.objtypesEnum.objtypeHexSummary
-                Call LoadJctsIntoList(LST_ShowPipesJcts, COMPDATA.ItemType.Exchanger, False, 0, False, False, True, False)
+                Call LoadJctsIntoList(LST_ShowPipesJcts, JunctionTypeEnum.HEAT_EXCH, False, 0, False, False, True, False)
                 PIC_ObjType.Image = My.Resources.ocHEX32
                 FRA_ShowPipes.Text = "Heat Exchangers in Design Alert"
             Case COMPDATA.objtypesEnum.objtypeTankSummary
                 ListObjType = COMPDATA.objtypesEnum.objtypeTankSummary
-                Call LoadJctsIntoList(LST_ShowPipesJcts, COMPDATA.ItemType.Tank, False, 0, False, False, True, False)
+                Call LoadJctsIntoList(LST_ShowPipesJcts, JunctionTypeEnum.TANK, False, 0, False, False, True, False)
                 PIC_ObjType.Image = My.Resources.ocTank32
                 FRA_ShowPipes.Text = "Tanks in Design Alert"
         End Select
@@ -1329,13 +1336,13 @@ Public Class DesignAlertMgrFrm
                 Case objtypesEnum.objtypeJct
                     LBL_PipeCount.Text = BuildSelectedItemCountDescription(LST_ShowPipesJcts, MaxJctIndex, "Selected:")
                 Case objtypesEnum.objtypePumpSummary
-                    LBL_PipeCount.Text = BuildSelectedItemCountDescription(LST_ShowPipesJcts, COMPDATA.NumberOfComponentTypes(COMPDATA.ItemType.Compressor), "Selected:")
+                    LBL_PipeCount.Text = BuildSelectedItemCountDescription(LST_ShowPipesJcts, COMPDATA.NumberOfComponentTypes(JunctionTypeEnum.PUMP), "Selected:")
                 Case objtypesEnum.objtypeValveSummary
-                    LBL_PipeCount.Text = BuildSelectedItemCountDescription(LST_ShowPipesJcts, COMPDATA.NumberOfComponentTypes(COMPDATA.ItemType.Valve), "Selected:")
+                    LBL_PipeCount.Text = BuildSelectedItemCountDescription(LST_ShowPipesJcts, NumberOfSummaryValves(), "Selected:")
                 Case objtypesEnum.objtypeHexSummary
-                    LBL_PipeCount.Text = BuildSelectedItemCountDescription(LST_ShowPipesJcts, COMPDATA.NumberOfComponentTypes(COMPDATA.ItemType.Exchanger), "Selected:")
+                    LBL_PipeCount.Text = BuildSelectedItemCountDescription(LST_ShowPipesJcts, COMPDATA.NumberOfComponentTypes(JunctionTypeEnum.HEAT_EXCH), "Selected:")
                 Case objtypesEnum.objtypeTankSummary
-                    LBL_PipeCount.Text = BuildSelectedItemCountDescription(LST_ShowPipesJcts, COMPDATA.NumberOfComponentTypes(COMPDATA.ItemType.Tank), "Selected:")
+                    LBL_PipeCount.Text = BuildSelectedItemCountDescription(LST_ShowPipesJcts, COMPDATA.NumberOfComponentTypes(JunctionTypeEnum.TANK), "Selected:")
             End Select
         End If
 

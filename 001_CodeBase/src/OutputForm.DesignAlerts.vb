@@ -7,21 +7,27 @@ Partial Friend Class OutputForm
     ''' All (AND). The values past their limits of each set met are marked in the pipe and junction
     ''' tables in the output control's design alert colours (swapped with its reverse colours
     ''' option), and DesignAlertsExist is set, which shows the alert buttons. The tables must hold the
-    ''' results (RowData the object's index, the columns the display order).
+    ''' results (RowData the object's index, the columns the display order). With Summaries True the
+    ''' same for the compressor/fan, valve, heat exchanger and tank summaries, whose alerts are added
+    ''' to those of the pipes and junctions.
     ''' </summary>
-    Public Sub CheckDesignAlerts()
+    Public Sub CheckDesignAlerts(Optional ByVal Summaries As Boolean = False)
         Dim AlertBack As Drawing.Color = OutputData.DesignAlertBackColor
         Dim AlertFore As Drawing.Color = OutputData.DesignAlertForeColor
-        Dim AnyMet As Boolean = False
+        Dim AnyMet As Boolean = Summaries And DesignAlertsExist
+        Dim Kinds() As COMPDATA.objtypesEnum = {COMPDATA.objtypesEnum.objtypePipe, COMPDATA.objtypesEnum.objtypeJct}
+        Dim SummaryKinds() As COMPDATA.objtypesEnum = {COMPDATA.objtypesEnum.objtypePumpSummary, COMPDATA.objtypesEnum.objtypeValveSummary, COMPDATA.objtypesEnum.objtypeHexSummary, COMPDATA.objtypesEnum.objtypeTankSummary}
 
         If OutputData.DesignAlertReverseColors Then
             AlertBack = OutputData.DesignAlertForeColor
             AlertFore = OutputData.DesignAlertBackColor
         End If
-        For Each IsPipe As Boolean In {True, False}
-            Dim Grid As RENVEVIAGrid = If(IsPipe, GRD_PipeOutput, GRDLST_JunctionOutput(0))
-            Dim Order() As OutputDisplayStruct = If(IsPipe, OutputData.DisplayOrderPipe, OutputData.DisplayOrderJct)
-            Dim ObjType As COMPDATA.objtypesEnum = If(IsPipe, COMPDATA.objtypesEnum.objtypePipe, COMPDATA.objtypesEnum.objtypeJct)
+        For Each ObjType As COMPDATA.objtypesEnum In If(Summaries, SummaryKinds, Kinds)
+            Dim IsPipe As Boolean = (ObjType = COMPDATA.objtypesEnum.objtypePipe)
+            ' The summaries by summarygridEnum, a compressor's columns behind its results diagram column.
+            Dim Summary As Integer = 2 * Array.IndexOf(SummaryKinds, ObjType) + 1
+            Dim Shift As Integer = If(ObjType = COMPDATA.objtypesEnum.objtypePumpSummary, OutputData.ShowResultsDiagCol, 0)
+            Dim Grid As RENVEVIAGrid = If(IsPipe, GRD_PipeOutput, If(Summaries, GRDLST_Summary(Summary), GRDLST_JunctionOutput(0)))
             For r As Integer = 1 To Grid.Rows - 1
                 Dim Obj As Integer = CInt(Grid.RowData(r))
                 For c As Integer = 1 To Grid.Cols - 1
@@ -37,15 +43,15 @@ Partial Friend Class OutputForm
                         Dim ParamsPast As Integer = 0
                         Dim Marks As New List(Of Integer)
                         For p As Integer = 1 To .NumDesignAlertParams
-                            Dim ParamsMarked As List(Of Integer) = OutputParamsPastAlert(ObjType, Obj, .DesignAlertParam(p))
+                            Dim ParamsMarked As List(Of Integer) = OutputParamsPastAlert(ObjType, Obj, .DesignAlertParam(p), Summary)
                             If ParamsMarked Is Nothing Then Continue For
                             ParamsPast = ParamsPast + 1
                             Marks.AddRange(ParamsMarked)
                         Next p
                         If ParamsPast = 0 Or (.ActionType = CDesignAlertSet.actiontypeEnum.actiontypeAll_AND And ParamsPast < .NumDesignAlertParams) Then Continue For
                         AnyMet = True
-                        For c As Integer = 1 To Math.Min(Grid.Cols - 1, Order.GetUpperBound(0))
-                            If Marks.Contains(Order(c).ParamID) Then
+                        For c As Integer = 1 + Shift To Grid.Cols - 1
+                            If Marks.Contains(GetOutputParameterIndex(ObjType, c - Shift)) Then
                                 Grid.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpBackColor, r, c) = AlertBack
                                 Grid.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpForeColor, r, c) = AlertFore
                             End If
@@ -53,7 +59,7 @@ Partial Friend Class OutputForm
                     End With
                 Next s
             Next r
-        Next IsPipe
+        Next ObjType
         DesignAlertsExist = AnyMet
     End Sub
 
@@ -61,9 +67,10 @@ Partial Friend Class OutputForm
     ''' The output parameters of object Obj that are past the limit of Alert (above a maximum or
     ''' below a minimum, in the alert's units), Nothing when none is. The alert's parameter stands
     ''' for the output parameters the alert manager relates it to (a pipe's average velocity for its
-    ''' inlet and outlet velocities), or for itself where it relates none.
+    ''' inlet and outlet velocities), or for itself where it relates none. A summary's (Summary, of
+    ''' summarygridEnum) object is its junction.
     ''' </summary>
-    Private Function OutputParamsPastAlert(ByVal ObjType As COMPDATA.objtypesEnum, ByVal Obj As Integer, ByVal Alert As CDesignAlertItem) As List(Of Integer)
+    Private Function OutputParamsPastAlert(ByVal ObjType As COMPDATA.objtypesEnum, ByVal Obj As Integer, ByVal Alert As CDesignAlertItem, ByVal Summary As Integer) As List(Of Integer)
         Dim Units As String = If(Alert.Units = "None", "", Alert.Units)
         Dim NumCalc, CalcID, CalcLocation, TransCalcID As Integer
         Dim Values() As Double = Nothing
@@ -78,8 +85,14 @@ Partial Friend Class OutputForm
             End If
             If ObjType = COMPDATA.objtypesEnum.objtypePipe Then
                 GetPipeOutputVars(Values, CalcID, Units, -1, False, True, OutputTimeStep, False, 3)
-            Else
+            ElseIf ObjType = COMPDATA.objtypesEnum.objtypeJct Then
                 GetJctOutputVars(Values, CalcID, Units, -1, True, OutputTimeStep, False, 3)
+            Else
+                ' The summary's value of its junction, kept where a junction table's would be.
+                Dim One() As Double = Nothing
+                GetSummaryOutputVars(Summary, 1, {0, Obj}, One, CalcID, Units, OutputTimeStep)
+                ReDim Values(Obj)
+                Values(Obj) = One(1)
             End If
             If Alert.MinMax = MaxMinEnum.MaxFlag And Values(Obj) <= Alert.Value Then Continue For
             If Alert.MinMax = MaxMinEnum.MinFlag And Values(Obj) >= Alert.Value Then Continue For

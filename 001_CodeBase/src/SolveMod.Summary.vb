@@ -15,7 +15,7 @@ Partial Module SolveMod
     ''' each written step of each junction (column 0 its time), as the unit change and the quick
     ''' graph read them. The columns are the output control's (a compressor's behind its results
     ''' diagram column while that is shown; a summary with none is not shown); names, types and
-    ''' valve states are text.
+    ''' valve states are text. Then the design alerts of the summaries are checked.
     ''' </summary>
     Private Sub FillSummaryTables()
         Dim Kinds() As COMPDATA.objtypesEnum = {COMPDATA.objtypesEnum.objtypePumpSummary, COMPDATA.objtypesEnum.objtypePumpTransient, COMPDATA.objtypesEnum.objtypeValveSummary, COMPDATA.objtypesEnum.objtypeValveTransient,
@@ -81,6 +81,7 @@ Partial Module SolveMod
             End With
             ShowOnOwnPage(FORMOutput.TAB_JunctionOutput, Grid, "TAB_Summary" & Index, Texts(Index - 1))
         Next Index
+        Call FORMOutput.CheckDesignAlerts(True)
     End Sub
 
     ''' <summary>

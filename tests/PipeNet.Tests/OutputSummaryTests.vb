@@ -210,6 +210,44 @@ Public Class OutputSummaryTests
         Assert.Equal({20.0!, 20, 20, 20, 20, 21, 21}, Pressures.Skip(1).Take(NumPoints).Select(Function(P) CSng(Math.Round(P, 3))))
     End Sub
 
+    ' The chain model's valve J3 (Cv 25: K = 891 x 1.8^4 / 25^2 = 14.965) given, in its window, a
+    ' Valves alert made in the Design Alert Manager it opens, of K at most 1: the manager lists the
+    ' model's valve and control valve (J3, J5) for the Valves kind, and after a run the valve
+    ' summary marks J3's K.
+    <Fact>
+    Public Sub ValveAlertFromTheValveWindowMarksTheValveSummary()
+        BuildChainModel()
+        Dim Listed As New List(Of String)
+        Dialogs.Answer(Of ValveForm)(Sub(f)
+                                         f.TAB_Specs.SelectedTab = f.TAB_DesignAlerts
+                                         f.BTN_DAManager.PerformClick()
+                                         f.LST_DesignAlerts.SetItemChecked(0, True)
+                                         f.BTN_OK.PerformClick()
+                                     End Sub)
+        Dialogs.Answer(Of DesignAlertMgrFrm)(Sub(f)
+                                                 f.BTN_CreateDesignAlert.PerformClick()
+                                                 f.TXT_DAName.Text = "Max K"
+                                                 f.CMB_DAObjectType.SelectedIndex = f.CMB_DAObjectType.FindStringExact("Valves")
+                                                 Listed.AddRange(f.LST_ShowPipesJcts.Items.Cast(Of Object).Select(Function(i) f.LST_ShowPipesJcts.GetItemText(i)))
+                                                 f.CMB_AvailableDA.SelectedIndex = f.CMB_AvailableDA.AFTListGetIndex(valvesumOutputEnum.valvesumK)
+                                                 f.TXT_DAValue.Text = "1"
+                                                 f.BTN_AddDA.PerformClick()
+                                                 f.BTN_UpdateAddDA.PerformClick()
+                                                 f.BTN_OK.PerformClick()
+                                             End Sub)
+        FORMWorkspace.WorkspaceJctIndex = JctIndexFromTag(3)
+        OpenSpecWindow()
+        Assert.Equal({"3", "5"}, Listed.Select(Function(t) t.Split(CChar(vbTab))(0)))
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.Empty(Dialogs.Messages)
+        Assert.True(FORMOutput.DesignAlertsExist)
+        Dim Grid As RENVEVIAGrid = FORMOutput.GRDLST_Summary(OutputForm.summarygridEnum.summarygridValve)
+        Dim Marked = Enumerable.Range(1, Grid.Rows - 1).SelectMany(Function(r) Enumerable.Range(1, Grid.Cols - 1).Where(Function(c) CType(Grid.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpBackColor, r, c), Drawing.Color) = OutputData.DesignAlertBackColor).Select(Function(c) Grid.TextMatrix(r, 0) & " " & Grid.TextMatrix(0, c)))
+        Assert.Equal({"3 K"}, Marked)
+    End Sub
+
     ' A double-click on the heading of the compressor summary's dP Stag. column (behind its results
     ' diagram column) opens the unit change, where kPa shows the chain model's 5 psid rise as
     ' 5 x 6.894757 = 34.474 kPa.
