@@ -366,12 +366,11 @@ Friend Class ExcelForm
                 ObjLists.Item(-3).Add(Jct.Number, Jct.NumberAndName(True, 1, False))
             End If
             'Valves
-            If Jct.JctType = JunctionTypeEnum.NO_TYPE _
-                Or Jct.JctType = JunctionTypeEnum.NO_TYPE _
+            If Jct.JctType = JunctionTypeEnum.VALVE _
+                Or Jct.JctType = JunctionTypeEnum.CHECK_VALVE _
                 Or Jct.JctType = JunctionTypeEnum.RELIEF_VALVE _
                 Or Jct.JctType = JunctionTypeEnum.CONTROL_VALVE _
-                Or Jct.JctType = JunctionTypeEnum.NO_TYPE _
-                Or Jct.JctType = JunctionTypeEnum.NO_TYPE Then
+                Or Jct.JctType = JunctionTypeEnum.THREE_WAY_VALVE Then
                 ObjLists.Item(-4).Add(Jct.Number, Jct.NumberAndName(True, 1, False))
             End If
 
@@ -567,10 +566,9 @@ Friend Class ExcelForm
             ObjectTypeDisplay.Add(ObjTypeEnum.Junction, "Junction")
 
             If COMPDATA.NumberOfComponentTypes(JunctionTypeEnum.PUMP) > 0 Then ObjectTypeDisplay.Add(ObjTypeEnum.PumpSummary, "Pump Summary")
-            If COMPDATA.NumberOfComponentTypes(JunctionTypeEnum.NO_TYPE) + COMPDATA.NumberOfComponentTypes(JunctionTypeEnum.NO_TYPE) +
+            If COMPDATA.NumberOfComponentTypes(JunctionTypeEnum.VALVE) + COMPDATA.NumberOfComponentTypes(JunctionTypeEnum.CHECK_VALVE) +
                 COMPDATA.NumberOfComponentTypes(JunctionTypeEnum.RELIEF_VALVE) + COMPDATA.NumberOfComponentTypes(JunctionTypeEnum.CONTROL_VALVE) +
-                 COMPDATA.NumberOfComponentTypes(JunctionTypeEnum.NO_TYPE) +
-                COMPDATA.NumberOfComponentTypes(JunctionTypeEnum.NO_TYPE) > 0 Then _
+                 COMPDATA.NumberOfComponentTypes(JunctionTypeEnum.THREE_WAY_VALVE) > 0 Then _
                             ObjectTypeDisplay.Add(ObjTypeEnum.ValveSummary, "Valve Summary")
 
             If COMPDATA.NumberOfComponentTypes(JunctionTypeEnum.HEAT_EXCH) > 0 Then _

@@ -248,6 +248,35 @@ Public Class OutputSummaryTests
         Assert.Equal({"3 K"}, Marked)
     End Sub
 
+    ' The chain model's valve J3 picked from the Excel link window's Valve Summary list, its Cv
+    ' into A1: K = 891 d^4 / Cv^2 back to Cv = sqrt(891 / 14.965) x 1.8^2 = 25.
+    <Fact>
+    Public Sub ExcelLinkOfTheValveSummaryWritesTheValvesCv()
+        BuildChainModel()
+        FORMMDI.MNU_AnalysisRun()
+        Dim Book As String = TempFile("ValveLink.xlsx")
+        Dim Pick = Sub(f As ExcelForm, Col As Integer, Item As String)
+                       f.GRD_ExportObjs.StartEditing(1, Col)
+                       f.CMB_ComponentEditor.SelectedIndex = f.CMB_ComponentEditor.Items.Cast(Of Object).ToList().FindIndex(Function(i) i.ToString().StartsWith(Item))
+                       GetType(ComboBox).GetMethod("OnDropDownClosed", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.CMB_ComponentEditor, {EventArgs.Empty})
+                   End Sub
+        Dialogs.Answer(Of ExcelForm)(Sub(f)
+                                         f.tb_Ex_NewLink.PerformClick()
+                                         Pick(f, 2, "Valve Summary")
+                                         Pick(f, 3, "J3")
+                                         Pick(f, 4, "Cv")
+                                         Dialogs.AnswerFile(Book)
+                                         f.tb_ex_Path.PerformClick()
+                                         f.tb_ex_export.PerformClick()
+                                         f.Close()
+                                     End Sub)
+        FORMMDI.MNU_FileExportInput()
+        Assert.Empty(Dialogs.Messages)
+        Dim Wb = New Microsoft.Office.Interop.Excel.Application().Workbooks.Open(Book)
+        Assert.Equal(25.0, CDbl(CType(Wb.Worksheets("Sheet1"), Microsoft.Office.Interop.Excel.Worksheet).Range("A1").Value2), 3)
+        Wb.Close(False)
+    End Sub
+
     ' A double-click on the heading of the compressor summary's dP Stag. column (behind its results
     ' diagram column) opens the unit change, where kPa shows the chain model's 5 psid rise as
     ' 5 x 6.894757 = 34.474 kPa.
