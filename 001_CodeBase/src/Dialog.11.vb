@@ -265,8 +265,11 @@ Partial Module Dialog
         FORMMDI.displayStatus("Opening File - Raw Data References")
         RawDataManager.ReadRawDataReferences(FileNum)
 
-        ' The base scenario (the first) is the one shown after opening.
-        RefStr = ScenarioMgr.Scenario(1).FullPath
+        ' The scenario current at saving (the file's Starting Scenario) is the one shown after
+        ' opening; the base scenario (the first) when the file names none.
+        With ScenarioMgr
+            If .InitialScenarioNum >= 1 And .InitialScenarioNum <= .NumScenarios Then RefStr = .Scenario(.InitialScenarioNum).FullPath Else RefStr = .Scenario(1).FullPath
+        End With
         ErrMsg = ScenarioMgr.SetScenario(RefStr)
         If Len(ErrMsg) > 0 Then GoTo ReadError
 

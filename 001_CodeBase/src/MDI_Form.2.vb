@@ -402,7 +402,12 @@ Partial Public Class MDI_Form
     ''' Loads the scenario that was active before the current one.
     ''' </summary>
     Public Sub MNU_ViewLastScenario()
-        If COMPDATA.ScenarioMgr.LastScenarioExists() Then COMPDATA.ScenarioMgr.LoadNewScenario("", True)
+        If COMPDATA.ScenarioMgr.LastScenarioExists() Then
+            ' The panel's mark moves from the scenario left to the one loaded.
+            ScenarioMgrControl1.SetTreeViewSelectImages(COMPDATA.ScenarioMgr.CurrentPathName, False)
+            COMPDATA.ScenarioMgr.LoadNewScenario("", True)
+            ScenarioMgrControl1.SetTreeViewSelectImages(COMPDATA.ScenarioMgr.CurrentPathName, True, True)
+        End If
     End Sub
 
     ''' <summary>

@@ -821,6 +821,10 @@ Partial Friend Class SystemPropertiesForm_Arrow
 
         LoadUnits()
 
+        ' The copy that Cancel restores is taken before any control is set, so it holds the
+        ' settings exactly as they were when the window opened (Same as Parent reloads the
+        ' controls later and keeps it).
+        Call SaveSystemData.CopyMeFrom(COMPDATA.SystemData)
         Load_SystemData()
 
         ' The first scenario has no parent, so the Same As Parent button is disabled and its image

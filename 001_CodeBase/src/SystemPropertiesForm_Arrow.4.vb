@@ -18,10 +18,6 @@ Partial Friend Class SystemPropertiesForm_Arrow
         ' EXE_Mode is off, it is not reset here.
         LoadFlag = True
 
-        ' The copy is taken before any control is set, so it holds the settings exactly as
-        ' they were on entry.
-        Call SaveSystemData.CopyMeFrom(COMPDATA.SystemData)
-
         'Load database
         Select Case COMPDATA.SystemData.DatabaseSource
             Case DataBaseSourceGPSA : OPT_Database_RENVEVIAStandard.Checked = True

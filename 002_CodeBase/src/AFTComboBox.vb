@@ -14,6 +14,27 @@ Friend Class AFTComboBox
 
     Private mAFTList As BindingList(Of AFTListItem) = New BindingList(Of AFTListItem)
     Private BindStarted As Boolean = False
+    Private ClearingSelection As Boolean = False
+
+    ''' <summary>
+    ''' -1 clears the selection. A bound list's position can't be -1: the change would move it to
+    ''' the first entry and select that, raising the change handlers for it. So on a bound list
+    ''' the selection is cleared without moving the position, and no change is raised for it.
+    ''' </summary>
+    Public Overrides Property SelectedIndex As Integer
+        Get
+            Return MyBase.SelectedIndex
+        End Get
+        Set(ByVal value As Integer)
+            ClearingSelection = (value = -1 AndAlso DataSource IsNot Nothing)
+            MyBase.SelectedIndex = value
+            ClearingSelection = False
+        End Set
+    End Property
+
+    Protected Overrides Sub OnSelectedIndexChanged(ByVal e As EventArgs)
+        If Not ClearingSelection Then MyBase.OnSelectedIndexChanged(e)
+    End Sub
 
     ''' <summary>
     ''' Attaching the list here makes the control show it. Later changes to AFTList reach the

@@ -90,30 +90,72 @@ Public Class JunctionFormsTests
         Assert.Equal(2.5!, JctObj(J).JOrifice.LossValueUser)
     End Sub
 
+    ' Same As in the pipe window from a pipe that is not first in its list: pipe 1 takes pipe 3's
+    ' 275 ft and 0.0625 in through one copy window.
     <Fact>
     Public Sub PipeWindowCopiesDataFromAnotherPipe()
         BuildTwoPressureModel()
         AddJunctionBetween(JunctionTypeEnum.BRANCH)
-        ' Pipe 2 has no length or diameter yet; pipe 1 is 1000 ft long, 0.05 ft inside.
-        Dim Picked As String = Nothing
+        With PipeObj(PipeIndexFromTag(3))
+            .LengthUnits = "feet"
+            .AddLengthSegment(275)
+            .IDUnits = "inches"
+            .ID = 0.0625
+        End With
+        Dim Copies As Integer = 0
         Dialogs.Answer(Of PipeForm)(Sub(f)
-                                        Picked = f.CMB_SameAs.GetItemText(f.CMB_SameAs.Items(0))
-                                        f.CMB_SameAs.SelectedIndex = 0
+                                        f.CMB_SameAs.SelectedIndex = SameAsIndex(f.CMB_SameAs, "3")
                                         f.BTN_OK.PerformClick()
                                     End Sub)
         Dialogs.Answer(Of PipeSameAsForm)(Sub(f)
+                                              Copies += 1
                                               f.BTN_Select_All.PerformClick()
                                               f.BTN_OK.PerformClick()
                                           End Sub)
-        FORMWorkspace.WorkspacePipeIndex = PipeIndexFromTag(2)
+        FORMWorkspace.WorkspacePipeIndex = PipeIndexFromTag(1)
         OpenSpecWindow()
         Assert.Empty(Dialogs.Messages)
-        Assert.StartsWith("1 ", Picked)
-        With PipeObj(PipeIndexFromTag(2))
-            Assert.Equal(1000.0!, .LengthTotal)
-            Assert.Equal(0.05!, .ID)
+        Assert.Equal(1, Copies)
+        With PipeObj(PipeIndexFromTag(1))
+            Assert.Equal(275.0!, .LengthTotal)
+            Assert.Equal(0.0625!, .ID)
         End With
     End Sub
+
+    ' Same As in the assigned pressure window from a junction that is not first in its list: J1
+    ' takes J3's 31.5 psia through one copy window.
+    <Fact>
+    Public Sub PressureJunctionWindowCopiesDataFromAJunctionNotFirstListed()
+        BuildTwoPressureModel()
+        Dim J3 As Integer = AddJunctionBetween(JunctionTypeEnum.PRESSURE_KNOWN)
+        With JctObj(J3).JPresKnown
+            .Pressure = 31.5!
+            .PressureUnits = "psia"
+            .Temperature = 68
+            .TemperatureUnits = "deg. F"
+        End With
+        Dim Copies As Integer = 0
+        Dialogs.Answer(Of PressureJctForm)(Sub(f)
+                                               f.CMB_SameAs.SelectedIndex = SameAsIndex(f.CMB_SameAs, "3")
+                                               f.BTN_OK.PerformClick()
+                                           End Sub)
+        Dialogs.Answer(Of PipeSameAsForm)(Sub(f)
+                                              Copies += 1
+                                              f.BTN_Select_All.PerformClick()
+                                              f.BTN_OK.PerformClick()
+                                          End Sub)
+        OpenJunctionWindow(JctIndexFromTag(1))
+        Assert.Empty(Dialogs.Messages)
+        Assert.Equal(1, Copies)
+        Assert.Equal(31.5!, JctObj(JctIndexFromTag(1)).JPresKnown.Pressure)
+    End Sub
+
+    ' The index of the Same As list's entry for the object numbered Number; not the first entry.
+    Private Shared Function SameAsIndex(ByVal List As AFTComboBox, ByVal Number As String) As Integer
+        Dim i As Integer = Enumerable.Range(0, List.Items.Count).First(Function(k) List.GetItemText(List.Items(k)).Split(" "c)(0) = Number)
+        Assert.True(i > 0)
+        Return i
+    End Function
 
     <Fact>
     Public Sub ScreenWindowStoresAUserK()

@@ -130,6 +130,54 @@ Public Class WorkspaceScenarioTests
         Assert.Empty(Dialogs.Messages)
     End Sub
 
+    ' A model saved with its child "Up" current (J1 20 psia there, 14.8 in the base) reopens on
+    ' Up, marked in the panel, and a batch run of the file runs Up: pipe 1 0.05 ft x 1000 ft of air
+    ' at 68 deg. F from 20 to 14.7 psia, isothermal (f 0.0296 at Re 9,660 by Colebrook, smooth):
+    ' 0.0009999 lbm/s, shown 0.0010 in the batch's pipe table (the base's 14.8 psia gives 0.0001).
+    <Fact>
+    Public Sub ModelReopensOnTheScenarioSavedCurrent()
+        Dim Tree As TreeView = ModelWithAChild("Up", 1).TVW_Scenarios
+        JctObj(JctIndexFromTag(1)).JPresKnown.Pressure = 20.0!
+        Dim ModelFile As String = TempFile("Current.aro")
+        Dialogs.AnswerFile(ModelFile)
+        FORMMDI.MNU_FileSaveAs()
+
+        FORMMDI.MNU_FileNew()
+        KeepTheModelsFluid()
+        FORMMDI.MNU_FilePrevious(1)
+        Assert.EndsWith("/Up", ScenarioMgr.CurrentPathName)
+        Assert.Equal(20.0!, JctObj(JctIndexFromTag(1)).JPresKnown.Pressure)
+        Assert.Equal(2, Tree.Nodes(0).Nodes(0).ImageIndex)
+
+        Dialogs.Answer(Of BatchManagerForm)(Sub(frm)
+                                                frm.LST_Models.Items.Add(ModelFile)
+                                                frm.BTN_Run.PerformClick()
+                                                frm.BTN_Close.PerformClick()
+                                            End Sub)
+        FORMMDI.MNU_FileBatch()
+        Dim Lines As String() = IO.File.ReadAllLines(IO.Path.ChangeExtension(ModelFile, ".dat"))
+        Assert.Contains(Lines, Function(l) l.TrimStart().StartsWith("1 ") AndAlso l.Contains("20.0000"))
+    End Sub
+
+    ' System Properties in a child with methane: Same as Parent (fluid data) takes the parent's
+    ' air into the window, and Cancel leaves the child's methane.
+    <Fact>
+    Public Sub CancelAfterSameAsParentKeepsTheChildsFluid()
+        ModelWithAChild("Gas", 1)
+        SystemData.ProjectFluid(1).FluidName = "methane"
+        Dim Shown As String = Nothing
+        Dialogs.Answer(Of SystemPropertiesForm_Arrow)(Sub(frm)
+                                                           frm.BTN_SameAsParent.PerformClick()
+                                                           ' The menu's Fluid Data entry, as the menu passes a click on it on.
+                                                           GetType(SystemPropertiesForm_Arrow).GetMethod("cmData_ItemClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm, New Object() {frm.cmData, New ToolStripItemClickedEventArgs(frm.mFluidData)})
+                                                           Shown = SystemData.ProjectFluid(1).FluidName
+                                                           frm.BTN_Cancel.PerformClick()
+                                                       End Sub)
+        FORMMDI.MNU_AnalysisFluid()
+        Assert.Equal("air", Shown)
+        Assert.Equal("methane", SystemData.ProjectFluid(1).FluidName)
+    End Sub
+
     ' The two-pressure model (its air read back as this program's own fluid) with a child of its
     ' base scenario made by the scenario manager's Create Child; the manager is handed back. The
     ' test's air has none of the database's property data: each of the Loads scenarios loaded (the
