@@ -131,9 +131,8 @@ Public Class WorkspaceScenarioTests
     End Sub
 
     ' A model saved with its child "Up" current (J1 20 psia there, 14.8 in the base) reopens on
-    ' Up, marked in the panel, and a batch run of the file runs Up: pipe 1 0.05 ft x 1000 ft of air
-    ' at 68 deg. F from 20 to 14.7 psia, isothermal (f 0.0296 at Re 9,660 by Colebrook, smooth):
-    ' 0.0009999 lbm/s, shown 0.0010 in the batch's pipe table (the base's 14.8 psia gives 0.0001).
+    ' Up, marked in the panel, and a batch run of the file runs Up: its junction table gives J1
+    ' 20.0000 psia.
     <Fact>
     Public Sub ModelReopensOnTheScenarioSavedCurrent()
         Dim Tree As TreeView = ModelWithAChild("Up", 1).TVW_Scenarios
