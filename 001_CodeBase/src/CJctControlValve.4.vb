@@ -212,7 +212,30 @@ Partial Friend Class CJctControlValve
         End Get
     End Property
 
+    ''' <summary>
+    ''' The set point (a pressure reducing or sustaining valve's pressure, a flow control valve's
+    ''' mass or volumetric flow, a pressure drop valve's drop) of the first transient table at the
+    ''' simulation time, or, with events, of the table of the last event taken (the junction's
+    ''' TransEventFlag) from that event's time (none yet: the steady set point), in the control
+    ''' units or in percent of the steady set point, given to the solver in its units as
+    ''' SetupInitialSolverData converts it.
+    ''' </summary>
     Public Sub TransientUpdate()
+        Dim Value As Single
+        Dim n As Integer
+        If AbsoluteTime <> 0 Then n = JctObj(ParentJctIndex).TransEventFlag - 1
+        If Not TransientExists Or n < 0 Then Exit Sub
+        Value = SolveMod.TransientTableValue(mvarTransientData(n), RepeatTransient(n), JctObj(ParentJctIndex).EventStartTime)
+        If PctDependentValues <> 0 Then Value = ControlValue * Value / 100
+        Select Case ValveType
+            Case ACTIVECONTROLVALVE
+                Value = Value * If(ControlType = FLMASSFLOW_BASED, Convert_To_lbm_s(ControlUnits), Convert_To_CFS(ControlUnits))
+            Case ACTIVESTEADYVALVE, ACTIVETHROTTLEVALVE
+                Value = ConvertPressure(Value, ControlUnits, "", GetPAmbientAt(PressureAmbientLocationEnum.UseElevation, 0, 0, JctObj(ParentJctIndex).JctElevation(If(ValveType = ACTIVESTEADYVALVE, DOWNSTREAM_JUNCTION_NODE, UPSTREAM_JUNCTION_NODE)), 0))
+            Case ACTIVEPRESSUREREDUCINGVALVE
+                Value = ConvertPressure(Value, ControlUnits, "psid", -1)
+        End Select
+        TransferXTSAndGSCValuesToSolver(solverValueTypeEnum.solverValueTypeAll, NO_GSC_SET, Value)
     End Sub
 
     Public Function GetTransientTextData() As String

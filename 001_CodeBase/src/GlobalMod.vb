@@ -460,7 +460,7 @@ Partial Module GlobalMod
     End Enum
 
     Public Enum datatypeconstants
-        datatypeTime = 0
+        datatypeTime = TIME_UNITS
     End Enum
 
     Public Enum TransientType

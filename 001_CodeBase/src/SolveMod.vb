@@ -1833,10 +1833,11 @@ Module SolveMod
                     ElemMdot(e) = ElementFlow(e, NodeP(ElemFrom(e)), NodeP(ElemTo(e)), ElemFf(e))
                 Next e
                 'a control or relief valve not in the state that these pressures call for goes on in that state
+                '(a control valve that has failed open or closed controls again first)
                 StateChanged = False
                 For e = 1 To NumElems
                     If ElemKind(e) = 4 AndAlso ElemState(e) <> JctObj(ElemObj(e)).JControlValve.SolverFailureState Then
-                        JctObj(ElemObj(e)).JControlValve.SolverFailureState = ElemState(e)
+                        JctObj(ElemObj(e)).JControlValve.SolverFailureState = If(JctObj(ElemObj(e)).JControlValve.SolverFailureState = 0, ElemState(e), 0)
                         StateChanged = True
                     ElseIf ElemKind(e) = 5 AndAlso ElemState(e) <> ElemHeld(e) Then
                         ElemHeld(e) = ElemState(e)

@@ -157,7 +157,7 @@ Public Class TransientTests
         Dim Flows() As Single = Nothing
         Dim Times() As Single = Nothing
         TransOutFile.OpenFile(False, -1, False)
-        TransOutFile.GetRangeValues(TransObjTypeEnum.TransObjTypePipe, PipeIndexFromTag(PipeTag), PipeOutputParameters.OUT_PIPE_MDOT, NumPoints, Flows, 0, 1, -1, -1, "None", True, False, Times)
+        TransOutFile.GetRangeValues(TransObjTypeEnum.TransObjTypePipe, PipeIndexFromTag(PipeTag), PipeOutputParameters.OUT_PIPE_MDOT, NumPoints, Flows, 0, TransientControl.StopTimeSeconds, -1, -1, "None", True, False, Times)
         TransOutFile.CloseFile(False)
         ReDim Preserve Flows(NumPoints)
         Return Flows
@@ -332,5 +332,63 @@ Public Class TransientTests
             Return 0
         End Function
     End Class
+
+    ''' <summary>Fills a window's transient table from its first row: time and value, pair by pair.</summary>
+    Private Shared Sub FillTable(ByVal Grid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic, ByVal ParamArray Cells() As String)
+        For i As Integer = 0 To Cells.Length - 1
+            Grid.TextMatrix(i \ 2 + 1, i Mod 2 + 1) = Cells(i)
+        Next
+    End Sub
+
+    ' J1 (20 psia) feeds, by pipe 2 (as pipe 1 of the falling-pressure model, 500 ft), a pressure
+    ' reducing valve J3 set in its window to 17 psia (stagnation, fully open K 1, default failure
+    ' action) and through it and pipe 3 (500 ft) J2, whose pressure rises from 16 psia at 0 s to
+    ' 18.5 at 2 s and falls back to 16 at 4 s. The valve's set point table (17 psia, 18 at 0.5 s)
+    ' starts when the valve starts opening. While it controls, its outlet is at the set point and
+    ' pipe 3 carries the laminar mdot = 2.3020E-11 (Pset^2 - P2^2) (lbf/ft2); while J2 is above
+    ' the set point the valve is closed (1 to 3 s). J2 falls to 16.9375 psia at 3.25 s: the valve
+    ' controls again, 1.0125E-6 lbm/s, and its table runs from 3.25 s: at 3.5 s set 17.5, J2
+    ' 16.625 psia: 1.4253E-5; at 4 s set 18, J2 16: 3.2459E-5.
+    <Fact>
+    Public Sub ControlValveThatClosedControlsAgainAndItsOpeningStartsItsTable()
+        BuildTwoPressureModel(20)
+        With JctObj(JctIndexFromTag(2)).JPresKnown
+            .Pressure = 16
+            .ClearAllTransientData(0)
+            .TransientData(0).AddXYData(0, 16, 1, 0, False)
+            .TransientData(0).AddXYData(2, 18.5, 1, 0, False)
+            .TransientData(0).AddXYData(4, 16, 1, 0, False)
+            .TransientData(0).YUnits(1) = "psia"
+        End With
+        Assert.Equal("", New AFTAPI.AFTAPIService().AFTAPIAddJctByCoords(JunctionTypeEnum.CONTROL_VALVE, 3, 250, 300))
+        AddNarrowPipe(2, 1, 3, 500)
+        AddNarrowPipe(3, 3, 2, 500)
+        Dialogs.Answer(Of ControlValveForm)(Sub(f)
+                                                f.OPT_ValveType_PRV.Checked = True
+                                                f.OPT_StartTransient_Single.Checked = True
+                                                f.CMB_EventParameter_FirstEvent.SelectedIndex = f.CMB_EventParameter_FirstEvent.FindStringExact("Control Valve State")
+                                                f.CMB_EventOperator_FirstEvent.SelectedIndex = f.CMB_EventOperator_FirstEvent.FindStringExact("Valve Start Opening")
+                                                f.TXT_Control.Text = "17"
+                                                Change_ComboBox_ListIndex(f.CMB_ControlUnits, "psia", False, False, False)
+                                                f.OPT_Loss_K.Checked = True
+                                                f.TXT_Loss.Text = "1"
+                                                FillTable(f.GRD_ControlTransientData_FirstTransient, "0", "17", "0.5", "18")
+                                                f.BTN_OK.PerformClick()
+                                            End Sub)
+        FORMWorkspace.WorkspaceJctIndex = JctIndexFromTag(3)
+        OpenSpecWindow()
+        SetTimes(0.25, 1)
+        TransientControl.StopTime = 4
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.Empty(Dialogs.Messages)
+        Dim Flows() As Single = WrittenFlows(3)
+        Assert.Equal(17, Flows.Length - 1)
+        Assert.InRange(Flows(9), -0.0000000001, 0.0000000001)
+        For Each Hand As Double() In {New Double() {14, 0.0000010125}, New Double() {15, 0.000014253}, New Double() {17, 0.000032459}}
+            Assert.InRange(Flows(CInt(Hand(0))), Hand(1) * 0.99, Hand(1) * 1.01)
+        Next
+    End Sub
 
 End Class
