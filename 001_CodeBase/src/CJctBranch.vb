@@ -984,7 +984,23 @@ Friend Class CJctBranch
     Public Sub SetupTransientData(Optional ByRef ClearMessagesFlag As Boolean = True)
     End Sub
 
+    ''' <summary>
+    ''' The source (+) or sink (-) flow of the first transient table at the simulation time, or,
+    ''' with events, of the table of the last event taken (the junction's TransEventFlag) from that
+    ''' event's time (none yet: the steady flow), in the table's mass flow units or in percent of
+    ''' the steady flow, in lbm/sec.
+    ''' </summary>
     Public Sub TransientUpdate()
+        Dim Value As Single
+        Dim n As Integer
+        If AbsoluteTime <> 0 Then n = JctObj(ParentJctIndex).TransEventFlag - 1
+        If Not TransientExists() Or TransientSpecialCondition <> 0 Or n < 0 Then Exit Sub
+        Value = SolveMod.TransientTableValue(mvarTransientData(n), RepeatTransient(n), JctObj(ParentJctIndex).EventStartTime)
+        If PctDependentValues = 0 Then
+            BoundaryFlowSolver = Value * Convert_To_lbm_s(mvarTransientData(n).YUnits(1))
+        Else
+            BoundaryFlowSolver = BoundaryFlow * Convert_To_lbm_s(BoundaryFlowUnits) * Value / 100
+        End If
     End Sub
 
     Public Sub TransferXTSAndGSCValuesToSolver(ByRef solverValueType As solverValueTypeEnum, Optional ByRef GSCParameter As Integer = 0, Optional ByRef ValueToSet As Single = 0)

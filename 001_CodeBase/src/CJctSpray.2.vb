@@ -413,7 +413,23 @@ Partial Friend Class CJctSpray
 
     End Sub
 
+    ''' <summary>
+    ''' The discharge CdA (loss type 0) of the first transient table at the simulation time, or,
+    ''' with events, of the table of the last event taken (the junction's TransEventFlag) from that
+    ''' event's time (none yet: the steady CdA), in the table's area units or in percent of the
+    ''' steady CdA.
+    ''' </summary>
     Public Sub TransientUpdate()
+        Dim Value As Single
+        Dim n As Integer
+        If AbsoluteTime <> 0 Then n = JctObj(ParentJctIndex).TransEventFlag - 1
+        If Not TransientExists Or LossType <> 0 Or n < 0 Then Exit Sub
+        Value = SolveMod.TransientTableValue(mvarTransientData(n), RepeatTransient(n), JctObj(ParentJctIndex).EventStartTime)
+        If PctDependentValues = 0 Then
+            CdASolver = Value * UNITS.GetConversionFactor(1, mvarTransientData(n).YUnits(1), "feet2")
+        Else
+            CdASolver = SteadyCdA * Value / 100
+        End If
     End Sub
 
     ''' <summary>

@@ -328,7 +328,24 @@ Partial Friend Class CJctTank
         End Set
     End Property
 
+    ''' <summary>
+    ''' The surface pressure of the first transient table at the simulation time, or, with events,
+    ''' of the table of the last event taken (the junction's TransEventFlag) from that event's time
+    ''' (none yet: the steady pressure), in the surface pressure units as the steady pressure is
+    ''' converted, or in percent of the steady pressure. A table of the surface elevation or of a
+    ''' closed tank's relief pressure leaves the surface pressure as it is.
+    ''' </summary>
     Public Sub TransientUpdate()
+        Dim Value As Single
+        Dim n As Integer
+        If AbsoluteTime <> 0 Then n = JctObj(ParentJctIndex).TransEventFlag - 1
+        If Not TransientExists Or n < 0 Or TankType = 2 Or (TankType = 0 And TransientModel = 1) Then Exit Sub
+        Value = SolveMod.TransientTableValue(mvarTransientData(n), RepeatTransient(n), JctObj(ParentJctIndex).EventStartTime)
+        If PctDependentValues = 0 Then
+            SurfacePressureSolver = UNITS.ConvertPressure(Value, SurfacePressureUnits, "", GetPAmbientAt(PressureAmbientLocationEnum.UseElevation, 0, 0, LiquidElevationFt(LiqLevelEnum.LiqLevelInitial), 0))
+        Else
+            SurfacePressureSolver = SurfacePressureSteady * Value / 100
+        End If
     End Sub
 
     Public Function ChangeJctSpecificParams(ByRef PrameterID As ChangeParamsEnum, ByRef ChangeCode As ChangeCodeEnum, ByRef NewSingleParam As Single, ByRef NewIntParam As Integer, ByRef NewStringParam As String) As ChangeObjErrorEnum

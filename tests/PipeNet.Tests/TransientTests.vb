@@ -391,4 +391,78 @@ Public Class TransientTests
         Next
     End Sub
 
+    ' J1 (20 psia) and J2 (14.7) of the two-pressure model; the tables set in three junctions'
+    ' windows, steps of 0.5 s to 2 s, each step solved quasi-steady through narrow pipes (as pipe
+    ' 1 of the falling-pressure model), laminar: mdot = 1.1510E-11 (Pa^2 - Pb^2) (lbf/ft2; mu
+    ' 1.2185E-5 lbm/ft-s, R 53.353, 527.67 R). Hand at 0, 0.5, 1, 1.5, 2 s:
+    ' - tank J3, surface 20, 16, 18 psia at 0, 1, 2 s, pipe 2 to J2: 4.3893E-5, 2.5755E-5,
+    '   9.5252E-6, 1.7401E-5, 2.5755E-5 lbm/s;
+    ' - branch J4, flow 0, -1E-5, +1E-5 lbm/s at 0, 1, 2 s (68 deg. F), between pipe 3 from J1 and
+    '   pipe 4 to J2: Pb^2 = (P1^2 + P2^2)/2 + q / (2 x 1.1510E-11), pipe 3: 2.1947E-5, 2.4447E-5,
+    '   2.6947E-5, 2.1947E-5, 1.6947E-5;
+    ' - spray J5, Cd 0.6 of 2E-6 ft2 at 100, 50, 75 % of its CdA, fed by pipe 5: Pa - 14.7 psia =
+    '   (mdot/CdA)^2 / (2 rho_a gc), rho_a = Pa/RT, by bisection on Pa: 3.5433E-5, 3.1883E-5,
+    '   2.6120E-5, 2.9360E-5, 3.1883E-5.
+    ' (The control valve's set point table runs in the test above.)
+    <Fact>
+    Public Sub TankBranchAndSprayTablesSetEachStep()
+        BuildTwoPressureModel(20)
+        Dim Api As New AFTAPI.AFTAPIService
+        For Each Jct As Integer() In {New Integer() {3, JunctionTypeEnum.TANK}, New Integer() {4, JunctionTypeEnum.BRANCH}, New Integer() {5, JunctionTypeEnum.SPRAY}}
+            Assert.Equal("", Api.AFTAPIAddJctByCoords(Jct(1), Jct(0), 250, 200 * (Jct(0) - 2)))
+        Next
+        For Each Pipe As Integer() In {New Integer() {2, 3, 2}, New Integer() {3, 1, 4}, New Integer() {4, 4, 2}, New Integer() {5, 1, 5}}
+            AddNarrowPipe(Pipe(0), Pipe(1), Pipe(2), 1000)
+        Next
+        Dialogs.Answer(Of TankForm)(Sub(f)
+                                        f.TXT_TankPressure.Text = "20"
+                                        Change_ComboBox_ListIndex(f.CMB_TankPressureUnits, "psia", False, False, False)
+                                        f.TXT_TankTemperature.Text = "68"
+                                        Change_ComboBox_ListIndex(f.CMB_TankTemperatureUnits, "deg. F", False, False, False)
+                                        FillTable(f.GRD_TransientData_FirstTransient, "0", "20", "1", "16", "2", "18")
+                                        f.BTN_OK.PerformClick()
+                                    End Sub)
+        Dialogs.Answer(Of BranchForm)(Sub(f)
+                                          f.CHK_ImposedFlow.CheckState = CheckState.Checked
+                                          f.TXT_Flow.Text = "0"
+                                          Change_ComboBox_ListIndex(f.CMB_FlowUnits, "lbm/sec", False, False, False)
+                                          FillTable(f.GRD_TransientData_FirstTransient, "0", "0", "1", "-0.00001", "2", "0.00001")
+                                          f.TXT_BoundaryTemperature.Text = "68"
+                                          Change_ComboBox_ListIndex(f.CMB_BoundaryTemperatureUnits, "deg. F", False, False, False)
+                                          f.BTN_OK.PerformClick()
+                                      End Sub)
+        Dialogs.Answer(Of SprayForm)(Sub(f)
+                                         f.OPT_Geometry_SprayNozzle.Checked = True
+                                         f.OPT_Loss_CdSpray.Checked = True
+                                         f.TXT_Loss.Text = "0.6"
+                                         f.TXT_FlowArea.Text = "0.000002"
+                                         f.OPT_AbsoluteTransient_Relative.Checked = True
+                                         f.CMB_FlowAreaUnits.Text = "feet2"
+                                         f.TXT_BackPressure.Text = "14.7"
+                                         f.CMB_BackPressureUnits.Text = "psia"
+                                         FillTable(f.GRD_TransientData_FirstTransient, "0", "100", "1", "50", "2", "75")
+                                         f.BTN_OK.PerformClick()
+                                     End Sub)
+        For Tag As Integer = 3 To 5
+            FORMWorkspace.WorkspaceJctIndex = JctIndexFromTag(Tag)
+            OpenSpecWindow()
+        Next
+        SetTimes(0.5, 1)
+        TransientControl.StopTime = 2
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.Empty(Dialogs.Messages)
+        Dim Hand As New Dictionary(Of Integer, Double()) From {
+            {2, {0.000043893, 0.000025755, 0.0000095252, 0.000017401, 0.000025755}},
+            {3, {0.000021947, 0.000024447, 0.000026947, 0.000021947, 0.000016947}},
+            {5, {0.000035433, 0.000031883, 0.00002612, 0.00002936, 0.000031883}}}
+        For Each Pipe As Integer In Hand.Keys
+            Dim Flows() As Single = WrittenFlows(Pipe)
+            For i As Integer = 0 To 4
+                Assert.InRange(Flows(i + 1), Hand(Pipe)(i) * 0.99, Hand(Pipe)(i) * 1.01)
+            Next
+        Next
+    End Sub
+
 End Class
