@@ -49,6 +49,7 @@ Partial Module SolveMod
     Private Sub SolveTransient(ByVal ShowProgress As Boolean, ByRef Msg As String)
         Dim TimeStep As Integer
         Dim j As Integer
+        Dim Steps As Double
 
         With TransientControl
             .StartTimeSeconds = .StartTime * Convert_To_seconds(.TimeUnits)
@@ -59,7 +60,9 @@ Partial Module SolveMod
                 SolverError = SolverErrorEnum.MODEL_NOT_DEFINED
                 Exit Sub
             End If
-            .TotalTimeSteps = NearLong((.StopTimeSeconds - .StartTimeSeconds) / .TimeStepSeconds, False)
+            'a whole number of steps, short of it only by the rounding of Singles, is counted whole
+            Steps = (.StopTimeSeconds - .StartTimeSeconds) / .TimeStepSeconds
+            .TotalTimeSteps = NearLong(Steps, NearRealNumbers(Steps, Math.Round(Steps)))
             If .Frequency < 1 Then .Frequency = 1
         End With
 

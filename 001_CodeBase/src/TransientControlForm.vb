@@ -25,6 +25,7 @@ Friend Class TransientControlForm
 	Private Sub BTN_OK_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_OK.Click
 		Dim Cancel As Boolean
 		Dim StartSeconds, StopSeconds, StepSeconds As Single
+		Dim Steps As Double
 
 		CheckParameterMagnitude(TXT_StartTime, "Start Time", 0, magnitudeValueTypeEnum.magnitudeNoMinimum, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, Cancel, True)
 		CheckParameterMagnitude(TXT_StopTime, "Stop Time", 0, magnitudeValueTypeEnum.magnitudeNoMinimum, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, Cancel, True)
@@ -54,7 +55,9 @@ Friend Class TransientControlForm
 			.StartTimeSeconds = StartSeconds
 			.StopTimeSeconds = StopSeconds
 			.TimeStepSeconds = StepSeconds
-			.TotalTimeSteps = NearLong((StopSeconds - StartSeconds) / StepSeconds, False)
+			' a whole number of steps, short of it only by the rounding of Singles, is counted whole
+			Steps = (StopSeconds - StartSeconds) / StepSeconds
+			.TotalTimeSteps = NearLong(Steps, NearRealNumbers(Steps, Math.Round(Steps)))
 		End With
 		FORMMDI(ChecklistEnum.checkListTransientControl) = True
 		ModelSavedFlag = False

@@ -465,4 +465,27 @@ Public Class TransientTests
         Next
     End Sub
 
+    ' Stop 1.3 s with a 0.1 s step set in the Transient Control window (1.3 / 0.1 in Single is
+    ' 12.999999): 13 steps, 14 written, the last at 1.3 s, where J1's table (16 psia at 1 s, 15 at
+    ' 2 s) gives 15.7 psia: mdot = 1.1510E-11 ((15.7 x 144)^2 - (14.7 x 144)^2) = 1.1510E-11 x
+    ' 630374 = 7.2556E-6 lbm/s.
+    <Fact>
+    Public Sub StopTimeOfAWholeNumberOfStepsRunsItsLastStep()
+        BuildFallingPressureModel()
+        JctObj(JctIndexFromTag(1)).JPresKnown.TransientData(0).AddXYData(2, 15, 1, 0, False)
+        Dialogs.Answer(Of TransientControlForm)(Sub(f)
+                                                    f.TXT_StopTime.Text = "1.3"
+                                                    f.TXT_TimeStep.Text = "0.1"
+                                                    f.BTN_OK.PerformClick()
+                                                End Sub)
+        FORMMDI.MNU_AnalysisTime()
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.Empty(Dialogs.Messages)
+        Dim Flows() As Single = WrittenFlows(1)
+        Assert.Equal(14, Flows.Length - 1)
+        Assert.InRange(Flows(14), 0.0000072556 * 0.99, 0.0000072556 * 1.01)
+    End Sub
+
 End Class
