@@ -462,7 +462,7 @@ Partial Module GlobalMod
     End Enum
 
     Public Enum datatypeconstants
-        datatypeTime = 0
+        datatypeTime = TIME_UNITS
     End Enum
 
     Public Enum TransientType

@@ -157,7 +157,7 @@ Public Class TransientTests
         Dim Flows() As Single = Nothing
         Dim Times() As Single = Nothing
         TransOutFile.OpenFile(False, -1, False)
-        TransOutFile.GetRangeValues(TransObjTypeEnum.TransObjTypePipe, PipeIndexFromTag(PipeTag), PipeOutputParameters.OUT_PIPE_MDOT, NumPoints, Flows, 0, 1, -1, -1, "None", True, False, Times)
+        TransOutFile.GetRangeValues(TransObjTypeEnum.TransObjTypePipe, PipeIndexFromTag(PipeTag), PipeOutputParameters.OUT_PIPE_MDOT, NumPoints, Flows, 0, TransientControl.StopTimeSeconds, -1, -1, "None", True, False, Times)
         TransOutFile.CloseFile(False)
         ReDim Preserve Flows(NumPoints)
         Return Flows
@@ -332,5 +332,160 @@ Public Class TransientTests
             Return 0
         End Function
     End Class
+
+    ''' <summary>Fills a window's transient table from its first row: time and value, pair by pair.</summary>
+    Private Shared Sub FillTable(ByVal Grid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic, ByVal ParamArray Cells() As String)
+        For i As Integer = 0 To Cells.Length - 1
+            Grid.TextMatrix(i \ 2 + 1, i Mod 2 + 1) = Cells(i)
+        Next
+    End Sub
+
+    ' J1 (20 psia) feeds, by pipe 2 (as pipe 1 of the falling-pressure model, 500 ft), a pressure
+    ' reducing valve J3 set in its window to 17 psia (stagnation, fully open K 1, default failure
+    ' action) and through it and pipe 3 (500 ft) J2, whose pressure rises from 16 psia at 0 s to
+    ' 18.5 at 2 s and falls back to 16 at 4 s. The valve's set point table (17 psia, 18 at 0.5 s)
+    ' starts when the valve starts opening. While it controls, its outlet is at the set point and
+    ' pipe 3 carries the laminar mdot = 2.3020E-11 (Pset^2 - P2^2) (lbf/ft2); while J2 is above
+    ' the set point the valve is closed (1 to 3 s). J2 falls to 16.9375 psia at 3.25 s: the valve
+    ' controls again, 1.0125E-6 lbm/s, and its table runs from 3.25 s: at 3.5 s set 17.5, J2
+    ' 16.625 psia: 1.4253E-5; at 4 s set 18, J2 16: 3.2459E-5.
+    <Fact>
+    Public Sub ControlValveThatClosedControlsAgainAndItsOpeningStartsItsTable()
+        BuildTwoPressureModel(20)
+        With JctObj(JctIndexFromTag(2)).JPresKnown
+            .Pressure = 16
+            .ClearAllTransientData(0)
+            .TransientData(0).AddXYData(0, 16, 1, 0, False)
+            .TransientData(0).AddXYData(2, 18.5, 1, 0, False)
+            .TransientData(0).AddXYData(4, 16, 1, 0, False)
+            .TransientData(0).YUnits(1) = "psia"
+        End With
+        Assert.Equal("", New AFTAPI.AFTAPIService().AFTAPIAddJctByCoords(JunctionTypeEnum.CONTROL_VALVE, 3, 250, 300))
+        AddNarrowPipe(2, 1, 3, 500)
+        AddNarrowPipe(3, 3, 2, 500)
+        Dialogs.Answer(Of ControlValveForm)(Sub(f)
+                                                f.OPT_ValveType_PRV.Checked = True
+                                                f.OPT_StartTransient_Single.Checked = True
+                                                f.CMB_EventParameter_FirstEvent.SelectedIndex = f.CMB_EventParameter_FirstEvent.FindStringExact("Control Valve State")
+                                                f.CMB_EventOperator_FirstEvent.SelectedIndex = f.CMB_EventOperator_FirstEvent.FindStringExact("Valve Start Opening")
+                                                f.TXT_Control.Text = "17"
+                                                Change_ComboBox_ListIndex(f.CMB_ControlUnits, "psia", False, False, False)
+                                                f.OPT_Loss_K.Checked = True
+                                                f.TXT_Loss.Text = "1"
+                                                FillTable(f.GRD_ControlTransientData_FirstTransient, "0", "17", "0.5", "18")
+                                                f.BTN_OK.PerformClick()
+                                            End Sub)
+        FORMWorkspace.WorkspaceJctIndex = JctIndexFromTag(3)
+        OpenSpecWindow()
+        SetTimes(0.25, 1)
+        TransientControl.StopTime = 4
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.Empty(Dialogs.Messages)
+        Dim Flows() As Single = WrittenFlows(3)
+        Assert.Equal(17, Flows.Length - 1)
+        Assert.InRange(Flows(9), -0.0000000001, 0.0000000001)
+        For Each Hand As Double() In {New Double() {14, 0.0000010125}, New Double() {15, 0.000014253}, New Double() {17, 0.000032459}}
+            Assert.InRange(Flows(CInt(Hand(0))), Hand(1) * 0.99, Hand(1) * 1.01)
+        Next
+    End Sub
+
+    ' J1 (20 psia) and J2 (14.7) of the two-pressure model; the tables set in three junctions'
+    ' windows, steps of 0.5 s to 2 s, each step solved quasi-steady through narrow pipes (as pipe
+    ' 1 of the falling-pressure model), laminar: mdot = 1.1510E-11 (Pa^2 - Pb^2) (lbf/ft2; mu
+    ' 1.2185E-5 lbm/ft-s, R 53.353, 527.67 R). Hand at 0, 0.5, 1, 1.5, 2 s:
+    ' - tank J3, surface 20, 16, 18 psia at 0, 1, 2 s, pipe 2 to J2: 4.3893E-5, 2.5755E-5,
+    '   9.5252E-6, 1.7401E-5, 2.5755E-5 lbm/s;
+    ' - branch J4, flow 0, -1E-5, +1E-5 lbm/s at 0, 1, 2 s (68 deg. F), between pipe 3 from J1 and
+    '   pipe 4 to J2: Pb^2 = (P1^2 + P2^2)/2 + q / (2 x 1.1510E-11), pipe 3: 2.1947E-5, 2.4447E-5,
+    '   2.6947E-5, 2.1947E-5, 1.6947E-5;
+    ' - spray J5, Cd 0.6 of 2E-6 ft2 at 100, 50, 75 % of its CdA, fed by pipe 5: Pa - 14.7 psia =
+    '   (mdot/CdA)^2 / (2 rho_a gc), rho_a = Pa/RT, by bisection on Pa: 3.5433E-5, 3.1883E-5,
+    '   2.6120E-5, 2.9360E-5, 3.1883E-5.
+    ' (The control valve's set point table runs in the test above.)
+    <Fact>
+    Public Sub TankBranchAndSprayTablesSetEachStep()
+        BuildTwoPressureModel(20)
+        Dim Api As New AFTAPI.AFTAPIService
+        For Each Jct As Integer() In {New Integer() {3, JunctionTypeEnum.TANK}, New Integer() {4, JunctionTypeEnum.BRANCH}, New Integer() {5, JunctionTypeEnum.SPRAY}}
+            Assert.Equal("", Api.AFTAPIAddJctByCoords(Jct(1), Jct(0), 250, 200 * (Jct(0) - 2)))
+        Next
+        For Each Pipe As Integer() In {New Integer() {2, 3, 2}, New Integer() {3, 1, 4}, New Integer() {4, 4, 2}, New Integer() {5, 1, 5}}
+            AddNarrowPipe(Pipe(0), Pipe(1), Pipe(2), 1000)
+        Next
+        Dialogs.Answer(Of TankForm)(Sub(f)
+                                        f.TXT_TankPressure.Text = "20"
+                                        Change_ComboBox_ListIndex(f.CMB_TankPressureUnits, "psia", False, False, False)
+                                        f.TXT_TankTemperature.Text = "68"
+                                        Change_ComboBox_ListIndex(f.CMB_TankTemperatureUnits, "deg. F", False, False, False)
+                                        FillTable(f.GRD_TransientData_FirstTransient, "0", "20", "1", "16", "2", "18")
+                                        f.BTN_OK.PerformClick()
+                                    End Sub)
+        Dialogs.Answer(Of BranchForm)(Sub(f)
+                                          f.CHK_ImposedFlow.CheckState = CheckState.Checked
+                                          f.TXT_Flow.Text = "0"
+                                          Change_ComboBox_ListIndex(f.CMB_FlowUnits, "lbm/sec", False, False, False)
+                                          FillTable(f.GRD_TransientData_FirstTransient, "0", "0", "1", "-0.00001", "2", "0.00001")
+                                          f.TXT_BoundaryTemperature.Text = "68"
+                                          Change_ComboBox_ListIndex(f.CMB_BoundaryTemperatureUnits, "deg. F", False, False, False)
+                                          f.BTN_OK.PerformClick()
+                                      End Sub)
+        Dialogs.Answer(Of SprayForm)(Sub(f)
+                                         f.OPT_Geometry_SprayNozzle.Checked = True
+                                         f.OPT_Loss_CdSpray.Checked = True
+                                         f.TXT_Loss.Text = "0.6"
+                                         f.TXT_FlowArea.Text = "0.000002"
+                                         f.OPT_AbsoluteTransient_Relative.Checked = True
+                                         f.CMB_FlowAreaUnits.Text = "feet2"
+                                         f.TXT_BackPressure.Text = "14.7"
+                                         f.CMB_BackPressureUnits.Text = "psia"
+                                         FillTable(f.GRD_TransientData_FirstTransient, "0", "100", "1", "50", "2", "75")
+                                         f.BTN_OK.PerformClick()
+                                     End Sub)
+        For Tag As Integer = 3 To 5
+            FORMWorkspace.WorkspaceJctIndex = JctIndexFromTag(Tag)
+            OpenSpecWindow()
+        Next
+        SetTimes(0.5, 1)
+        TransientControl.StopTime = 2
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.Empty(Dialogs.Messages)
+        Dim Hand As New Dictionary(Of Integer, Double()) From {
+            {2, {0.000043893, 0.000025755, 0.0000095252, 0.000017401, 0.000025755}},
+            {3, {0.000021947, 0.000024447, 0.000026947, 0.000021947, 0.000016947}},
+            {5, {0.000035433, 0.000031883, 0.00002612, 0.00002936, 0.000031883}}}
+        For Each Pipe As Integer In Hand.Keys
+            Dim Flows() As Single = WrittenFlows(Pipe)
+            For i As Integer = 0 To 4
+                Assert.InRange(Flows(i + 1), Hand(Pipe)(i) * 0.99, Hand(Pipe)(i) * 1.01)
+            Next
+        Next
+    End Sub
+
+    ' Stop 1.3 s with a 0.1 s step set in the Transient Control window (1.3 / 0.1 in Single is
+    ' 12.999999): 13 steps, 14 written, the last at 1.3 s, where J1's table (16 psia at 1 s, 15 at
+    ' 2 s) gives 15.7 psia: mdot = 1.1510E-11 ((15.7 x 144)^2 - (14.7 x 144)^2) = 1.1510E-11 x
+    ' 630374 = 7.2556E-6 lbm/s.
+    <Fact>
+    Public Sub StopTimeOfAWholeNumberOfStepsRunsItsLastStep()
+        BuildFallingPressureModel()
+        JctObj(JctIndexFromTag(1)).JPresKnown.TransientData(0).AddXYData(2, 15, 1, 0, False)
+        Dialogs.Answer(Of TransientControlForm)(Sub(f)
+                                                    f.TXT_StopTime.Text = "1.3"
+                                                    f.TXT_TimeStep.Text = "0.1"
+                                                    f.BTN_OK.PerformClick()
+                                                End Sub)
+        FORMMDI.MNU_AnalysisTime()
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.Empty(Dialogs.Messages)
+        Dim Flows() As Single = WrittenFlows(1)
+        Assert.Equal(14, Flows.Length - 1)
+        Assert.InRange(Flows(14), 0.0000072556 * 0.99, 0.0000072556 * 1.01)
+    End Sub
 
 End Class
