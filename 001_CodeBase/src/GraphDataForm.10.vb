@@ -661,7 +661,7 @@ Partial Friend Class GraphDataForm
 		For Each key As Integer In newlist.Keys
 			index = lst.AFTListGetIndex(key)
 			If index > -1 Then
-				lst.AFTListChangeNameText(index, newlist(key))
+				lst.AFTListChangeNameText(index, (newlist(key)))
 			Else
 				lst.AFTListAdd(newlist(key), key)
 			End If

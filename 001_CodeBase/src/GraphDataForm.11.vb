@@ -27,7 +27,7 @@ Partial Friend Class GraphDataForm
             idx = lst.AFTListGetIndex(key)
             'If device name already exists in device list, then change the name
             If idx > -1 Then
-                lst.AFTListChangeNameText(idx, newlist(key))
+                lst.AFTListChangeNameText(idx, (newlist(key)))
             Else
                 'if the name does not exist in the list then add it
                 lst.AFTListAdd(newlist(key), key)
