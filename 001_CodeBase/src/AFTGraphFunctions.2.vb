@@ -355,7 +355,7 @@ Partial Module RENVEVIAGraphFunctions
                         ' Type 2 is set back before the next solve, so the sweep stays at fixed
                         ' flow.
                         JctObj(PipeIndex).JPump.PumpType = 0
-                        SystemPressure = CompressorDP(PipeIndex, FlowQty * ConvertFlowToLb_Sec, True, PumpSpeed, False, False, -1) * ConvertPressureToFt
+                        SystemPressure = CompressorDP(PipeIndex, FlowQty * ConvertFlowToLb_Sec, True, PumpSpeed * 100, False, False, -1) * ConvertPressureToFt
                         JctObj(PipeIndex).JPump.PumpType = 2
                         EstimatedPumpPressure = CommonNumbers.Maximum(SystemPressure, EstimatedPumpPressure)
                         If SystemPressure < 0 Then SystemPressure = 0 'Prevent plotting erratic 0 comp dp points

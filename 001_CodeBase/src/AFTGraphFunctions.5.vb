@@ -55,7 +55,7 @@ Partial Module RENVEVIAGraphFunctions
     For Each Tag In PumpWorkingDataByTag.Keys
       Dim PumpWorkingData As PvS_PumpWorkingData = PumpWorkingDataByTag.Item(Tag)
       'NOTE: All CompressorDP values are for delta head.
-      Dim ShutoffPressure As Single = SOLVMOD2.CompressorDP(PumpWorkingData.PumpIndex, 0, True, PumpWorkingData.Speed)
+      Dim ShutoffPressure As Single = SOLVMOD2.CompressorDP(PumpWorkingData.PumpIndex, 0, True, PumpWorkingData.Speed * 100)
       ShutoffPressureByTag.Item(Tag) = ShutoffPressure
       Dim PumpString As String = vbTab + JctObj(PumpWorkingData.PumpIndex).NumberAndName(True) + "  " +
         FormattedNumber(ShutoffPressure, ShutoffPressure, ShutoffPressure) + " psid (" +
@@ -220,13 +220,13 @@ Partial Module RENVEVIAGraphFunctions
       Dim DP, DP1Hi, DP1Lo, DP2Hi, DP2Lo As Double
       Do
         NewtonCount += 1
-        DP = SOLVMOD2.CompressorDP(JctIndex, FlowNext, True, Speed) - DPTarget
+        DP = SOLVMOD2.CompressorDP(JctIndex, FlowNext, True, Speed * 100) - DPTarget
         ' This is a central-difference slope over ±1% of flow. Example: flow 10 evaluates at 10.1
         ' and 9.9, a width of 0.2.
         DP1Hi = FlowNext * 1.01
         DP1Lo = FlowNext * 0.99
-        DP2Hi = SOLVMOD2.CompressorDP(JctIndex, DP1Hi, True, Speed)
-        DP2Lo = SOLVMOD2.CompressorDP(JctIndex, DP1Lo, True, Speed)
+        DP2Hi = SOLVMOD2.CompressorDP(JctIndex, DP1Hi, True, Speed * 100)
+        DP2Lo = SOLVMOD2.CompressorDP(JctIndex, DP1Lo, True, Speed * 100)
         Mtrx = (DP2Hi - DP2Lo) / (DP1Hi - DP1Lo)
         ' A NaN slope, from a zero-width window, is treated as flat so the retry below runs.
         If Double.IsNaN(Mtrx) Then Mtrx = 0
@@ -238,8 +238,8 @@ Partial Module RENVEVIAGraphFunctions
           DP1Hi = FlowNext * 1.1
           ' The flat-slope retry widens the window to ±10%.
           DP1Lo = FlowNext * 0.9
-          DP2Hi = SOLVMOD2.CompressorDP(JctIndex, DP1Hi, True, Speed)
-          DP2Lo = SOLVMOD2.CompressorDP(JctIndex, DP1Lo, True, Speed)
+          DP2Hi = SOLVMOD2.CompressorDP(JctIndex, DP1Hi, True, Speed * 100)
+          DP2Lo = SOLVMOD2.CompressorDP(JctIndex, DP1Lo, True, Speed * 100)
           Mtrx = (DP2Hi - DP2Lo) / (DP1Hi - DP1Lo)
           ' If still flat at the minimum guess, the slope is taken about the solved flow of the
           ' junction's PipeIndex(2) pipe instead.

@@ -174,7 +174,7 @@ Partial Module RENVEVIAGraphFunctions
                     For Each tag In PumpWorkingDict.Keys
                         PumpData = PumpWorkingDict(tag)
                         With PumpData
-                            .DP = SOLVMOD2.CompressorDP(.PumpIndex, StartingCompIndepValue * PumpWorkingDict(tag).FactorFlowToMDot, True, .Speed, False, False, .RhoLocal) *
+                            .DP = SOLVMOD2.CompressorDP(.PumpIndex, StartingCompIndepValue * PumpWorkingDict(tag).FactorFlowToMDot, True, .Speed * 100, False, False, .RhoLocal) *
                                         PumpWorkingDict(tag).FactorDPFromPSID
                             ' Clamping at zero keeps a pump run past shutoff from subtracting head
                             ' from the composite sum.

@@ -231,7 +231,7 @@ Partial Friend Class GraphDataForm
 
                     ' The flow goes in as mass flow (chart flow times Factor), and the result is
                     ' converted to chart pressure units.
-                    PumpSysHead = SOLVMOD2.CompressorDP(JunctionIndex, PumpFlow * Factor, True, PumpSpeedSelectedPump, False, False, PumpStationPipeDensity) * ConversionFactor
+                    PumpSysHead = SOLVMOD2.CompressorDP(JunctionIndex, PumpFlow * Factor, True, PumpSpeedSelectedPump * 100, False, False, PumpStationPipeDensity) * ConversionFactor
 
 
                     ' Negative heads are plotted as zero.

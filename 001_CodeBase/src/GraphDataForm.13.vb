@@ -436,7 +436,7 @@ Partial Friend Class GraphDataForm
                         Next
                         JctObj(PumpJctNum).JPump.PumpType = 0
 
-                        SystemReading = SOLVMOD2.CompressorDP(PumpJctNum, PumpCorrectionFlowPt * ConvertedSystemFlow, True, PumpSpeedFound, False, False, -1) * ConvertedSystemReading
+                        SystemReading = SOLVMOD2.CompressorDP(PumpJctNum, PumpCorrectionFlowPt * ConvertedSystemFlow, True, PumpSpeedFound * 100, False, False, -1) * ConvertedSystemReading
                         JctObj(PumpJctNum).JPump.PumpType = 2
                         ' PumpHead keeps the highest compressor reading, taken before negative
                         ' readings are clipped to zero.

@@ -359,7 +359,7 @@ Partial Friend Class GraphDataForm
                     ' Negative results are clamped to zero, so a pump past its curve adds nothing
                     ' rather than lowering the total.
                     DataHead(i) = CompressorDP(PumpJct(i), _
-                         TotalSystemFlow * CompositeFlow(i), True, DataPumpSpeed(i), False, False, IntakeDensity(i)) _
+                         TotalSystemFlow * CompositeFlow(i), True, DataPumpSpeed(i) * 100, False, False, IntakeDensity(i)) _
                         * DataSystemHead(i)
 
                     If DataHead(i) < 0.0 Then
@@ -665,7 +665,7 @@ Partial Friend Class GraphDataForm
                                 JctConstant(PumpJct(i), m) = PumpConstant(PumpJct(i), m)
                             Next
                             DataHead(i) = CompressorDP(PumpJct(i), TotalSystemFlow * CompositeFlow(i), True, _
-                                        DataPumpSpeed(i), False, False, IntakeDensity(i)) * DataSystemHead(i)
+                                        DataPumpSpeed(i) * 100, False, False, IntakeDensity(i)) * DataSystemHead(i)
 
                             If DataHead(i) < 0.0 Then
 

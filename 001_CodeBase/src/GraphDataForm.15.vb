@@ -274,7 +274,7 @@ Partial Friend Class GraphDataForm
                     For ReturnedListPtr = 1 To NumberOfCurvesToGraph
 
                         DeltaPn = CSng(CompressorDP(JunctionArray(ReturnedListPtr), CDbl(SingularPumpFlow * FlowData(ReturnedListPtr)), True, _
-                                PumpSpeedAtEachPoint(ReturnedListPtr), False, False, CalcDensity(ReturnedListPtr)) * PressureData(ReturnedListPtr))
+                                PumpSpeedAtEachPoint(ReturnedListPtr) * 100, False, False, CalcDensity(ReturnedListPtr)) * PressureData(ReturnedListPtr))
                         ' A pump past the end of its curve adds nothing rather than subtracting
                         ' head from the composite.
                         If DeltaPn < 0 Then DeltaPn = 0

@@ -612,7 +612,7 @@ Partial Friend Class GraphDataForm
 							For kij = 0 To 4
 								SolveMod.JctConstant(PumpChartIndex(PumpIndex), kij) = JctConstantPumpStationSpecified(PumpChartIndex(PumpIndex), kij)
 							Next kij
-							PointOnCurveHeadLoss(PumpIndex) = CSng(SOLVMOD2.CompressorDP(PumpChartIndex(PumpIndex), ThisPointFlow * PointOnCurveTotalFlow(PumpIndex), True, PtOnCurvePumpSpeed(PumpIndex), False, False, FactorSystemCurve(PumpIndex)) * PointOnCurveAvgPumpDP(PumpIndex))
+							PointOnCurveHeadLoss(PumpIndex) = CSng(SOLVMOD2.CompressorDP(PumpChartIndex(PumpIndex), ThisPointFlow * PointOnCurveTotalFlow(PumpIndex), True, PtOnCurvePumpSpeed(PumpIndex) * 100, False, False, FactorSystemCurve(PumpIndex)) * PointOnCurveAvgPumpDP(PumpIndex))
 							' A negative result is clamped to zero so it cannot reduce the summed
 							' loss.
 							If PointOnCurveHeadLoss(PumpIndex) < 0 Then

@@ -398,7 +398,7 @@ Partial Friend Class GraphDataForm
         For PumpNum = 1 To NumPumpsInCurve
             JctIndex = PumpJctIndex(PumpNum)
             ShutoffDelP(PumpNum) = CompressorDP(JctIndex, ZERO_DOUBLE_SINGLE, _
-                                                True, Speed(PumpNum), False, False, -1)
+                                                True, Speed(PumpNum) * 100, False, False, -1)
             If ExplanationStringOnly Then
                 ExplanationString = vbTab & JctObj(PumpJctIndex(PumpNum)).NumberAndName(True, 1, True) & "  " & _
                                     FormattedNumber(ShutoffDelP(PumpNum), ShutoffDelP(PumpNum), ShutoffDelP(PumpNum), -1) & " psid (" & _

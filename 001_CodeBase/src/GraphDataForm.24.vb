@@ -84,14 +84,14 @@ Partial Friend Class GraphDataForm
                 ' The residual is taken inside this loop, not before it, so it belongs to the same
                 ' flow as the slope after any doubling. A positive value means the curve is above
                 ' the target at this flow.
-                DPTargetZero = SOLVMOD2.CompressorDP(JctIndex, FlowGuessCalc, True, Speed, False, False, -1) - DPTarget
+                DPTargetZero = SOLVMOD2.CompressorDP(JctIndex, FlowGuessCalc, True, Speed * 100, False, False, -1) - DPTarget
                 ' A ±1% span around the guess: at 100 the curve is sampled at 101 and 99, and the
                 ' difference is divided by 2.
                 RawDP_U = FlowGuessCalc * 1.01
                 RawDP_L = FlowGuessCalc * 0.99
 
-                RawDP = SOLVMOD2.CompressorDP(JctIndex, RawDP_U, True, Speed, False, False, -1)
-                RawDP_50 = SOLVMOD2.CompressorDP(JctIndex, RawDP_L, True, Speed, False, False, -1)
+                RawDP = SOLVMOD2.CompressorDP(JctIndex, RawDP_U, True, Speed * 100, False, False, -1)
+                RawDP_50 = SOLVMOD2.CompressorDP(JctIndex, RawDP_L, True, Speed * 100, False, False, -1)
 
                 RawDP_TanLine = (RawDP - RawDP_50) / (RawDP_U - RawDP_L)
                 ' A NaN slope is treated as flat so the wider ±10% span below is tried.
@@ -103,8 +103,8 @@ Partial Friend Class GraphDataForm
                     RawDP_U = FlowGuessCalc * 1.1
                     ' The second attempt samples at 110 and 90 for a guess of 100, a span of 20.
                     RawDP_L = FlowGuessCalc * 0.9
-                    RawDP = SOLVMOD2.CompressorDP(JctIndex, RawDP_U, True, Speed, False, False, -1)
-                    RawDP_50 = SOLVMOD2.CompressorDP(JctIndex, RawDP_L, True, Speed, False, False, -1)
+                    RawDP = SOLVMOD2.CompressorDP(JctIndex, RawDP_U, True, Speed * 100, False, False, -1)
+                    RawDP_50 = SOLVMOD2.CompressorDP(JctIndex, RawDP_L, True, Speed * 100, False, False, -1)
                     RawDP_TanLine = (RawDP - RawDP_50) / (RawDP_U - RawDP_L)
                     'if the slope is again zero, there is no solution, leave the previous flow guess as the output, set flag
                     If CommonNumbers.NearRealNumbers(RawDP_TanLine, 0.0#, 0.99999) And CommonNumbers.NearRealNumbers(FlowGuess, 0.01, 0.99999) Then
@@ -112,8 +112,8 @@ Partial Friend Class GraphDataForm
                         FlowGuessCalc = GlobalMod.PipeObj(GlobalMod.JctObj(JctIndex).PipeIndex(SuctionOrDischarge.Discharge)).OutputFlowPipe
                         RawDP_U = FlowGuessCalc * 1.1
                         RawDP_L = FlowGuessCalc * 0.9
-                        RawDP = SOLVMOD2.CompressorDP(JctIndex, RawDP_U, True, Speed, False, False, -1)
-                        RawDP_50 = SOLVMOD2.CompressorDP(JctIndex, RawDP_L, True, Speed, False, False, -1)
+                        RawDP = SOLVMOD2.CompressorDP(JctIndex, RawDP_U, True, Speed * 100, False, False, -1)
+                        RawDP_50 = SOLVMOD2.CompressorDP(JctIndex, RawDP_L, True, Speed * 100, False, False, -1)
                         RawDP_TanLine = (RawDP - RawDP_50) / (RawDP_U - RawDP_L)
                     End If
                     ' A slope still flat after every retry shows a message and sets ErrFlag, but

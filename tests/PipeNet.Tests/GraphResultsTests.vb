@@ -13,19 +13,31 @@ Public Class GraphResultsTests
 
     Private Const Hidden As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
 
-    ' The two-pressure model with junction J3 of type JctType on a second path from UpTag to
-    ' DownTag: pipe 2 into J3 and pipe 3 out of it, each 500 ft of 0.05 ft.
-    Private Shared Function AddPathThrough(ByVal JctType As JunctionTypeEnum, ByVal UpTag As Integer, ByVal DownTag As Integer) As Integer
+    ' The two-pressure model with junction J(Tag), by default J3, of type JctType on a further
+    ' path from UpTag to DownTag: pipe Tag - 1 into it and pipe Tag out of it, each 500 ft of 0.05 ft.
+    Private Shared Function AddPathThrough(ByVal JctType As JunctionTypeEnum, ByVal UpTag As Integer, ByVal DownTag As Integer, Optional ByVal Tag As Integer = 3) As Integer
         Dim Api As New AFTAPI.AFTAPIService
-        Assert.Equal("", Api.AFTAPIAddJctByCoords(JctType, 3, 250, 300))
-        Assert.Equal("", Api.AFTAPIAddPipe(2, UpTag, 3))
-        Assert.Equal("", Api.AFTAPIAddPipe(3, 3, DownTag))
+        Assert.Equal("", Api.AFTAPIAddJctByCoords(JctType, Tag, 250, 100 * Tag))
+        Assert.Equal("", Api.AFTAPIAddPipe(Tag - 1, UpTag, Tag))
+        Assert.Equal("", Api.AFTAPIAddPipe(Tag, Tag, DownTag))
         AutoConnectAll(False)
-        For p As Integer = 2 To 3
+        For p As Integer = Tag - 1 To Tag
             PipeObj(p).LengthUnits = "feet" : PipeObj(p).AddLengthSegment(500) : PipeObj(p).IDUnits = "feet" : PipeObj(p).ID = 0.05 : PipeObj(p).IsPipeDefined(True)
         Next
-        Return JctIndexFromTag(3)
+        Return JctIndexFromTag(Tag)
     End Function
+
+    ' Compressor J(Tag) on a path from J2 to J1, with what the compressor window's OK leaves for a
+    ' curve of pressure rise against mass flow: Rise - Coef Q^2 psid, Q in lbm/hr.
+    Private Shared Sub AddCompressor(ByVal Tag As Integer, ByVal Rise As Single, ByVal Coef As Single)
+        Dim J As Integer = AddPathThrough(JunctionTypeEnum.PUMP, 2, 1, Tag)
+        With JctObj(J).JPump
+            .PumpType = 0 : .Speed = 1 : .AddPumpConfig() : .CurrentConfig = 1
+            .FlowType = 1 : .FlowUnits = "lbm/hr" : .PressureType = 1 : .PressureUnits = "psid"
+            .PumpConfig(1).CurveFitConstant(0) = Rise : .PumpConfig(1).CurveFitConstant(2) = -Coef
+        End With
+        JctObj(J).IsJctDefined(False, False)
+    End Sub
 
     ' Analysis > Run, then Graph Results.
     Private Shared Sub RunAndShowGraphs()
@@ -140,14 +152,7 @@ Public Class GraphResultsTests
     <Fact>
     Public Sub CompressorAndSystemCurvesAreDrawnWithTheDataPointsListed()
         BuildTwoPressureModel(15.0!)
-        Dim J As Integer = AddPathThrough(JunctionTypeEnum.PUMP, 2, 1)
-        ' What the compressor window's OK leaves for a curve of pressure rise against mass flow.
-        With JctObj(J).JPump
-            .PumpType = 0 : .Speed = 1 : .AddPumpConfig() : .CurrentConfig = 1
-            .FlowType = 1 : .FlowUnits = "lbm/hr" : .PressureType = 1 : .PressureUnits = "psid"
-            .PumpConfig(1).CurveFitConstant(0) = 0.5 : .PumpConfig(1).CurveFitConstant(2) = -0.04
-        End With
-        JctObj(J).IsJctDefined(False, False)
+        AddCompressor(3, 0.5!, 0.04!)
         RunAndShowGraphs()
         Dim Curve = Function(Name As String) Points(FORMGraph.GRA_Data.Series.Cast(Of DevExpress.XtraCharts.Series)().Single(Function(s) s.LegendText = Name))
         Dim SystemCurve = Sub(Line As List(Of DevExpress.XtraCharts.SeriesPoint))
@@ -243,6 +248,39 @@ Public Class GraphResultsTests
         Automatic()
         Assert.Equal(CDbl(Axis.WholeRange.MaxValue), CDbl(FORMGraph.txtMax.Text), 4)
         Assert.Empty(Dialogs.Messages)
+    End Sub
+
+    ' Compressors J3 (rise 0.5 - 0.04 Q^2 psid, Q in lbm/hr) and J5 (0.6 - 0.05 Q^2) in parallel
+    ' from J2 (14.7 psia) to J1 (15.0 psia), at full speed, graphed in lbm/min: each takes half of
+    ' the total, so 0.012 lbm/min is 0.36 lbm/hr a compressor, 0.494816 and 0.59352 psid, drawn at
+    ' their mean 0.544168 psid; 0.072 lbm/min is 2.16 lbm/hr, 0.313376 and 0.36672, mean 0.340048
+    ' (python3).
+    <Fact>
+    Public Sub ParallelCompositeCompressorCurveInTheUnitsPicked()
+        BuildTwoPressureModel(15.0!)
+        AddCompressor(3, 0.5!, 0.04!)
+        AddCompressor(5, 0.6!, 0.05!)
+        RunAndShowGraphs()
+        With FORMGraphData
+            .tab_Specs.SelectedTabPage = .tab_PvS
+            .cmb_PvSCurveType.SelectedIndex = .cmb_PvSCurveType.FindStringExact("Parallel (Composite)")
+            .cmb_PvSXUnits.SelectedIndex = .cmb_PvSXUnits.FindStringExact("lbm/min")
+            For i As Integer = 0 To .chklst_PvSMultiplePumps.Items.Count - 1
+                .chklst_PvSMultiplePumps.SetItemChecked(i, True)
+            Next
+            .opt_PvSFlowRangeUser.Checked = True
+            .txt_PvSFlowStart.Text = "0.012"
+            .txt_PvSFlowEnd.Text = "0.072"
+            .cmb_PvSDataPoints.SelectedIndex = .cmb_PvSDataPoints.FindStringExact("6")
+            .btn_Apply.PerformClick()
+        End With
+        Assert.Empty(Dialogs.Messages)
+        Assert.Equal("Mass Flow Rate (lbm/min)", FORMGraph.GraphAxisX.Title.Text)
+        Dim Composite As List(Of DevExpress.XtraCharts.SeriesPoint) = Points(FORMGraph.GRA_Data.Series.Cast(Of DevExpress.XtraCharts.Series)().Single(Function(s) s.LegendText = "COMP"))
+        Assert.Equal(0.012, Composite.First().NumericalArgument, 6)
+        Assert.Equal(0.072, Composite.Last().NumericalArgument, 6)
+        Assert.Equal(0.544168, Composite.First().Values(0), 5)
+        Assert.Equal(0.340048, Composite.Last().Values(0), 5)
     End Sub
 
 End Class
