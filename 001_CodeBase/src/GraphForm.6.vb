@@ -156,9 +156,10 @@ Partial Friend Class GraphForm
             GRA_Data.Legend.UseCheckBoxes = True
             Dim i As Integer
             For i = 0 To GRA_Data.Series.Count - 1
-                ' The "Junctions" series keeps its legend text. For the other series, Tag holds
-                ' the default legend text.
-                If GRA_Data.Series(i).Name = "Junctions" Then Continue For
+                ' The "Junctions" series keeps its legend text, as does a series whose Tag holds
+                ' no text (GraphSeriesAddPoint's True). For the other series, Tag holds the
+                ' default legend text.
+                If GRA_Data.Series(i).Name = "Junctions" OrElse Not TypeOf GRA_Data.Series(i).Tag Is String Then Continue For
                 GRA_Data.Series(i).LegendText = CType(GRA_Data.Series(i).Tag, String)
             Next i
 

@@ -148,7 +148,8 @@ Public Class GraphResultsTests
     ' system curve, laminar isothermal pipes (Hagen-Poiseuille with rho = p/RT, mu = 1.81E-5 Pa s):
     ' P^2 falls by 256 mu R T L m / (gc pi D^4) = 3345 psia^2 per lbm/s in each pipe, so the rise
     ' needed is sqrt(15^2 + 3345 m) - sqrt(14.7^2 - 3345 m) = 0.32253 psid at 1E-4 lbm/s and
-    ' 0.43517 psid at 6E-4 lbm/s (python3). The System Curve tab draws the same system curve.
+    ' 0.43517 psid at 6E-4 lbm/s (python3). The System Curve tab, drawn next, draws the same
+    ' system curve, its legend still SYSTEM (not the "True" of its Tag).
     <Fact>
     Public Sub CompressorAndSystemCurvesAreDrawnWithTheDataPointsListed()
         BuildTwoPressureModel(15.0!)
@@ -179,7 +180,7 @@ Public Class GraphResultsTests
             .txt_SystemFlowEnd.Text = "0.0006"
             .cmb_SystemDataPoints.SelectedIndex = .cmb_SystemDataPoints.FindStringExact("6")
             .btn_Apply.PerformClick()
-            SystemCurve(Points(FORMGraph.GRA_Data.Series.Cast(Of DevExpress.XtraCharts.Series)().Single()))
+            SystemCurve(Curve("SYSTEM"))
         End With
         Assert.Empty(Dialogs.Messages)
     End Sub
