@@ -467,6 +467,8 @@ Partial Friend Class GraphDataForm
 				NumBars = 0
 				Dim series As DevExpress.XtraCharts.Series
 				series = FORMGraph.GraphSeriesSwiftNew()
+				' Named as SetDefaultLegend titled it above: the parameter's name.
+				series.LegendText = NumSetTitles(ParamIndex + 1)
 				PipeIndex = 0
 				For i = 0 To chklst_SolutionsComponents.CheckedItems.Count - 1
 					PipeOrJctTag = chklst_SolutionsComponents.CheckedItems(i).value

@@ -187,7 +187,7 @@ Public Class GraphResultsTests
 
     ' Junction stagnation temperature, its parameter checked from the keyboard (selected, then
     ' space): adiabatic pipes keep the 68 deg. F of the supplies at every junction, plotted in the
-    ' Output window's deg. F (not 527.67 deg. R).
+    ' Output window's deg. F (not 527.67 deg. R), under the parameter's name (not "Series 0").
     <Fact>
     Public Sub SolutionGraphOfAJunctionParameterTakesItsUnits()
         RunBranchPath()
@@ -209,6 +209,7 @@ Public Class GraphResultsTests
         Assert.EndsWith("(deg. F)", FORMGraph.GraphAxisY.Title.Text)
         Assert.Equal(3, Points(FORMGraph.GRA_Data.Series(0)).Count)
         Assert.All(Points(FORMGraph.GRA_Data.Series(0)), Sub(p) Assert.Equal(68.0, p.Values(0), 2))
+        Assert.Equal("Temperature Stagnation Inlet", FORMGraph.GRA_Data.Series(0).LegendText)
     End Sub
 
     ' Profile of pipe 1 (14.8 to 14.7 psia): a Y range of 19 to 18.25 typed in the format menu
