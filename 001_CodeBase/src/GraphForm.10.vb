@@ -185,8 +185,15 @@ Partial Friend Class GraphForm
 
         End If
     End Sub
+    ''' <summary>
+    ''' The main window's Show Junctions and Legend buttons, just set for the graph in front, shown
+    ''' on this graph as its own toolbar buttons show them.
+    ''' </summary>
     Public Sub ShowGraphToggles()
-
+        tb_Gr_ShowJctOverlay.Checked = FORMMenus.tb_Gr_ShowJctOverlay.Pressed
+        ShowJunctionLabels(tb_Gr_ShowJctOverlay.Checked)
+        tb_GR_Legend.Checked = FORMMenus.tb_GR_Legend.Pressed
+        GRA_Data.Legend.Visibility = IIf(tb_GR_Legend.Checked, DevExpress.Utils.DefaultBoolean.True, DevExpress.Utils.DefaultBoolean.False)
     End Sub
     Public Sub setlabels()
 

@@ -654,12 +654,16 @@ Partial Public Class MDI_Form
                 ' excluded from the reset near the top.
                 FORMGraph.SetAnnotationMode(Not FORMGraph.AnnotationMode)
             Case FORMMenus.tb_Gr_ShowJctOverlay.Name
-                ' The button state is flipped before showGraphToggles runs, so that call sees the
-                ' new state.
+                ' Both buttons take the graph in front's states, then this one is flipped before
+                ' showGraphToggles runs, so that call sees the new state.
+                tb_Gr_ShowJctOverlay.Pressed = FORMGraph.tb_Gr_ShowJctOverlay.Checked
+                tb_GR_Legend.Pressed = FORMGraph.tb_GR_Legend.Checked
                 tb_Gr_ShowJctOverlay.Pressed = Not tb_Gr_ShowJctOverlay.Pressed
                 FORMGraph.showGraphToggles()
             Case FORMMenus.tb_GR_Legend.Name
                 ' As above, the legend button is flipped before the graph toggles are refreshed.
+                tb_Gr_ShowJctOverlay.Pressed = FORMGraph.tb_Gr_ShowJctOverlay.Checked
+                tb_GR_Legend.Pressed = FORMGraph.tb_GR_Legend.Checked
                 tb_GR_Legend.Pressed = Not tb_GR_Legend.Pressed
                 FORMGraph.showGraphToggles()
 

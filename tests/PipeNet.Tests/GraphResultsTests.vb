@@ -285,4 +285,24 @@ Public Class GraphResultsTests
         Assert.Equal(0.340048, Composite.Last().Values(0), 5)
     End Sub
 
+    ' The main window's Show Junctions and Legend items, for the graph in front (the profile of
+    ' pipes 2 and 3 with J1, J3 and J2 on it): each click hides, then shows again, the junction
+    ' lines and labels or the legend, as the graph's own toolbar buttons do.
+    <Fact>
+    Public Sub MainWindowShowJunctionsAndLegendToggleTheGraphInFront()
+        RunBranchPath()
+        ProfileOf(1, 2)
+        FORMGraphData.btn_Apply.PerformClick()
+        Dim Labels As DevExpress.XtraCharts.Series = FORMGraph.GRA_Data.Series.Cast(Of DevExpress.XtraCharts.Series)().Single(Function(s) s.Name = "Junctions")
+        For Each Shown As Boolean In {False, True}
+            FORMMenus.tb_Gr_ShowJctOverlay.PerformClick()
+            Assert.Equal(Shown, Labels.Visible)
+            Assert.All(FORMGraph.GraphAxisX.ConstantLines, Sub(l) Assert.Equal(Shown, l.Visible))
+            FORMMenus.tb_GR_Legend.PerformClick()
+            Assert.Equal(If(Shown, DevExpress.Utils.DefaultBoolean.True, DevExpress.Utils.DefaultBoolean.False), FORMGraph.GRA_Data.Legend.Visibility)
+            Assert.Equal(Shown, Labels.Visible)
+        Next
+        Assert.Empty(Dialogs.Messages)
+    End Sub
+
 End Class
