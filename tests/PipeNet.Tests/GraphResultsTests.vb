@@ -13,19 +13,31 @@ Public Class GraphResultsTests
 
     Private Const Hidden As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
 
-    ' The two-pressure model with junction J3 of type JctType on a second path from UpTag to
-    ' DownTag: pipe 2 into J3 and pipe 3 out of it, each 500 ft of 0.05 ft.
-    Private Shared Function AddPathThrough(ByVal JctType As JunctionTypeEnum, ByVal UpTag As Integer, ByVal DownTag As Integer) As Integer
+    ' The two-pressure model with junction J(Tag), by default J3, of type JctType on a further
+    ' path from UpTag to DownTag: pipe Tag - 1 into it and pipe Tag out of it, each 500 ft of 0.05 ft.
+    Private Shared Function AddPathThrough(ByVal JctType As JunctionTypeEnum, ByVal UpTag As Integer, ByVal DownTag As Integer, Optional ByVal Tag As Integer = 3) As Integer
         Dim Api As New AFTAPI.AFTAPIService
-        Assert.Equal("", Api.AFTAPIAddJctByCoords(JctType, 3, 250, 300))
-        Assert.Equal("", Api.AFTAPIAddPipe(2, UpTag, 3))
-        Assert.Equal("", Api.AFTAPIAddPipe(3, 3, DownTag))
+        Assert.Equal("", Api.AFTAPIAddJctByCoords(JctType, Tag, 250, 100 * Tag))
+        Assert.Equal("", Api.AFTAPIAddPipe(Tag - 1, UpTag, Tag))
+        Assert.Equal("", Api.AFTAPIAddPipe(Tag, Tag, DownTag))
         AutoConnectAll(False)
-        For p As Integer = 2 To 3
+        For p As Integer = Tag - 1 To Tag
             PipeObj(p).LengthUnits = "feet" : PipeObj(p).AddLengthSegment(500) : PipeObj(p).IDUnits = "feet" : PipeObj(p).ID = 0.05 : PipeObj(p).IsPipeDefined(True)
         Next
-        Return JctIndexFromTag(3)
+        Return JctIndexFromTag(Tag)
     End Function
+
+    ' Compressor J(Tag) on a path from J2 to J1, with what the compressor window's OK leaves for a
+    ' curve of pressure rise against mass flow: Rise - Coef Q^2 psid, Q in lbm/hr.
+    Private Shared Sub AddCompressor(ByVal Tag As Integer, ByVal Rise As Single, ByVal Coef As Single)
+        Dim J As Integer = AddPathThrough(JunctionTypeEnum.PUMP, 2, 1, Tag)
+        With JctObj(J).JPump
+            .PumpType = 0 : .Speed = 1 : .AddPumpConfig() : .CurrentConfig = 1
+            .FlowType = 1 : .FlowUnits = "lbm/hr" : .PressureType = 1 : .PressureUnits = "psid"
+            .PumpConfig(1).CurveFitConstant(0) = Rise : .PumpConfig(1).CurveFitConstant(2) = -Coef
+        End With
+        JctObj(J).IsJctDefined(False, False)
+    End Sub
 
     ' Analysis > Run, then Graph Results.
     Private Shared Sub RunAndShowGraphs()
@@ -136,18 +148,12 @@ Public Class GraphResultsTests
     ' system curve, laminar isothermal pipes (Hagen-Poiseuille with rho = p/RT, mu = 1.81E-5 Pa s):
     ' P^2 falls by 256 mu R T L m / (gc pi D^4) = 3345 psia^2 per lbm/s in each pipe, so the rise
     ' needed is sqrt(15^2 + 3345 m) - sqrt(14.7^2 - 3345 m) = 0.32253 psid at 1E-4 lbm/s and
-    ' 0.43517 psid at 6E-4 lbm/s (python3). The System Curve tab draws the same system curve.
+    ' 0.43517 psid at 6E-4 lbm/s (python3). The System Curve tab, drawn next, draws the same
+    ' system curve, its legend still SYSTEM (not the "True" of its Tag).
     <Fact>
     Public Sub CompressorAndSystemCurvesAreDrawnWithTheDataPointsListed()
         BuildTwoPressureModel(15.0!)
-        Dim J As Integer = AddPathThrough(JunctionTypeEnum.PUMP, 2, 1)
-        ' What the compressor window's OK leaves for a curve of pressure rise against mass flow.
-        With JctObj(J).JPump
-            .PumpType = 0 : .Speed = 1 : .AddPumpConfig() : .CurrentConfig = 1
-            .FlowType = 1 : .FlowUnits = "lbm/hr" : .PressureType = 1 : .PressureUnits = "psid"
-            .PumpConfig(1).CurveFitConstant(0) = 0.5 : .PumpConfig(1).CurveFitConstant(2) = -0.04
-        End With
-        JctObj(J).IsJctDefined(False, False)
+        AddCompressor(3, 0.5!, 0.04!)
         RunAndShowGraphs()
         Dim Curve = Function(Name As String) Points(FORMGraph.GRA_Data.Series.Cast(Of DevExpress.XtraCharts.Series)().Single(Function(s) s.LegendText = Name))
         Dim SystemCurve = Sub(Line As List(Of DevExpress.XtraCharts.SeriesPoint))
@@ -174,14 +180,14 @@ Public Class GraphResultsTests
             .txt_SystemFlowEnd.Text = "0.0006"
             .cmb_SystemDataPoints.SelectedIndex = .cmb_SystemDataPoints.FindStringExact("6")
             .btn_Apply.PerformClick()
-            SystemCurve(Points(FORMGraph.GRA_Data.Series.Cast(Of DevExpress.XtraCharts.Series)().Single()))
+            SystemCurve(Curve("SYSTEM"))
         End With
         Assert.Empty(Dialogs.Messages)
     End Sub
 
     ' Junction stagnation temperature, its parameter checked from the keyboard (selected, then
     ' space): adiabatic pipes keep the 68 deg. F of the supplies at every junction, plotted in the
-    ' Output window's deg. F (not 527.67 deg. R).
+    ' Output window's deg. F (not 527.67 deg. R), under the parameter's name (not "Series 0").
     <Fact>
     Public Sub SolutionGraphOfAJunctionParameterTakesItsUnits()
         RunBranchPath()
@@ -203,6 +209,7 @@ Public Class GraphResultsTests
         Assert.EndsWith("(deg. F)", FORMGraph.GraphAxisY.Title.Text)
         Assert.Equal(3, Points(FORMGraph.GRA_Data.Series(0)).Count)
         Assert.All(Points(FORMGraph.GRA_Data.Series(0)), Sub(p) Assert.Equal(68.0, p.Values(0), 2))
+        Assert.Equal("Temperature Stagnation Inlet", FORMGraph.GRA_Data.Series(0).LegendText)
     End Sub
 
     ' Profile of pipe 1 (14.8 to 14.7 psia): a Y range of 19 to 18.25 typed in the format menu
@@ -242,6 +249,59 @@ Public Class GraphResultsTests
         FORMGraph.chkAutoScale.Checked = True
         Automatic()
         Assert.Equal(CDbl(Axis.WholeRange.MaxValue), CDbl(FORMGraph.txtMax.Text), 4)
+        Assert.Empty(Dialogs.Messages)
+    End Sub
+
+    ' Compressors J3 (rise 0.5 - 0.04 Q^2 psid, Q in lbm/hr) and J5 (0.6 - 0.05 Q^2) in parallel
+    ' from J2 (14.7 psia) to J1 (15.0 psia), at full speed, graphed in lbm/min: each takes half of
+    ' the total, so 0.012 lbm/min is 0.36 lbm/hr a compressor, 0.494816 and 0.59352 psid, drawn at
+    ' their mean 0.544168 psid; 0.072 lbm/min is 2.16 lbm/hr, 0.313376 and 0.36672, mean 0.340048
+    ' (python3).
+    <Fact>
+    Public Sub ParallelCompositeCompressorCurveInTheUnitsPicked()
+        BuildTwoPressureModel(15.0!)
+        AddCompressor(3, 0.5!, 0.04!)
+        AddCompressor(5, 0.6!, 0.05!)
+        RunAndShowGraphs()
+        With FORMGraphData
+            .tab_Specs.SelectedTabPage = .tab_PvS
+            .cmb_PvSCurveType.SelectedIndex = .cmb_PvSCurveType.FindStringExact("Parallel (Composite)")
+            .cmb_PvSXUnits.SelectedIndex = .cmb_PvSXUnits.FindStringExact("lbm/min")
+            For i As Integer = 0 To .chklst_PvSMultiplePumps.Items.Count - 1
+                .chklst_PvSMultiplePumps.SetItemChecked(i, True)
+            Next
+            .opt_PvSFlowRangeUser.Checked = True
+            .txt_PvSFlowStart.Text = "0.012"
+            .txt_PvSFlowEnd.Text = "0.072"
+            .cmb_PvSDataPoints.SelectedIndex = .cmb_PvSDataPoints.FindStringExact("6")
+            .btn_Apply.PerformClick()
+        End With
+        Assert.Empty(Dialogs.Messages)
+        Assert.Equal("Mass Flow Rate (lbm/min)", FORMGraph.GraphAxisX.Title.Text)
+        Dim Composite As List(Of DevExpress.XtraCharts.SeriesPoint) = Points(FORMGraph.GRA_Data.Series.Cast(Of DevExpress.XtraCharts.Series)().Single(Function(s) s.LegendText = "COMP"))
+        Assert.Equal(0.012, Composite.First().NumericalArgument, 6)
+        Assert.Equal(0.072, Composite.Last().NumericalArgument, 6)
+        Assert.Equal(0.544168, Composite.First().Values(0), 5)
+        Assert.Equal(0.340048, Composite.Last().Values(0), 5)
+    End Sub
+
+    ' The main window's Show Junctions and Legend items, for the graph in front (the profile of
+    ' pipes 2 and 3 with J1, J3 and J2 on it): each click hides, then shows again, the junction
+    ' lines and labels or the legend, as the graph's own toolbar buttons do.
+    <Fact>
+    Public Sub MainWindowShowJunctionsAndLegendToggleTheGraphInFront()
+        RunBranchPath()
+        ProfileOf(1, 2)
+        FORMGraphData.btn_Apply.PerformClick()
+        Dim Labels As DevExpress.XtraCharts.Series = FORMGraph.GRA_Data.Series.Cast(Of DevExpress.XtraCharts.Series)().Single(Function(s) s.Name = "Junctions")
+        For Each Shown As Boolean In {False, True}
+            FORMMenus.tb_Gr_ShowJctOverlay.PerformClick()
+            Assert.Equal(Shown, Labels.Visible)
+            Assert.All(FORMGraph.GraphAxisX.ConstantLines, Sub(l) Assert.Equal(Shown, l.Visible))
+            FORMMenus.tb_GR_Legend.PerformClick()
+            Assert.Equal(If(Shown, DevExpress.Utils.DefaultBoolean.True, DevExpress.Utils.DefaultBoolean.False), FORMGraph.GRA_Data.Legend.Visibility)
+            Assert.Equal(Shown, Labels.Visible)
+        Next
         Assert.Empty(Dialogs.Messages)
     End Sub
 
