@@ -286,7 +286,8 @@ Namespace DevExpress.XtraTreeList
             End If
             Dim g = e.Graphics
             Dim cache As New GraphicsCache(g)
-            Dim selected = Selection.Contains(node) OrElse (e.State And TreeNodeStates.Selected) <> 0
+            ' In a multi-select list the selection (not the focused row) is drawn selected.
+            Dim selected = Selection.Contains(node) OrElse (Not OptionsSelection.MultiSelect AndAlso (e.State And TreeNodeStates.Selected) <> 0)
             Dim spans = ColumnSpans()
             If spans.Count = 0 Then
                 e.DrawDefault = True
@@ -313,7 +314,7 @@ Namespace DevExpress.XtraTreeList
                 Dim args As New CustomDrawNodeCellEventArgs(cache, r, app, node, col, text)
                 RaiseEvent CustomDrawNodeCell(Me, args)
                 If args.Handled Then Continue For
-                Dim back = If(app.BackColor.IsEmpty, View.BackColor, app.BackColor)
+                Dim back = If(app.BackColor.IsEmpty, If(selected, SystemColors.Highlight, View.BackColor), app.BackColor)
                 Using b As New SolidBrush(back)
                     g.FillRectangle(b, r)
                 End Using
@@ -366,9 +367,10 @@ Namespace DevExpress.XtraTreeList
             RaiseEvent FocusedNodeChanged(Me, New FocusedNodeChangedEventArgs(old, node))
         End Sub
 
+        ' The check events are the user's: a node checked from code (Action Unknown) raises none.
         Private Sub ViewBeforeCheck(sender As Object, e As TreeViewCancelEventArgs)
             Dim node = TryCast(e.Node.Tag, TreeListNode)
-            If node Is Nothing Then Return
+            If node Is Nothing OrElse e.Action = TreeViewAction.Unknown Then Return
             Dim prev = If(e.Node.Checked, CheckState.Checked, CheckState.Unchecked)
             Dim args As New CheckNodeEventArgs(node, prev, If(e.Node.Checked, CheckState.Unchecked, CheckState.Checked))
             RaiseEvent BeforeCheckNode(Me, args)
@@ -377,7 +379,7 @@ Namespace DevExpress.XtraTreeList
 
         Private Sub ViewAfterCheck(sender As Object, e As TreeViewEventArgs)
             Dim node = TryCast(e.Node.Tag, TreeListNode)
-            If node IsNot Nothing Then RaiseEvent AfterCheckNode(Me, New NodeEventArgs(node))
+            If node IsNot Nothing AndAlso e.Action <> TreeViewAction.Unknown Then RaiseEvent AfterCheckNode(Me, New NodeEventArgs(node))
         End Sub
 
         ''' <summary>A click in a cell: check-box columns toggle; other editable columns with an editor open it over the cell.</summary>
@@ -506,16 +508,16 @@ Namespace DevExpress.XtraTreeList
             End Get
         End Property
 
-        ''' <summary>Row and cell bounds of the nodes now on screen.</summary>
+        ''' <summary>Row and cell bounds of the nodes now on screen (none before the list is laid out, while it initializes or updates).</summary>
         Public ReadOnly Property ViewInfo As ViewInfo.TreeListViewInfo
             Get
                 Dim vi As New ViewInfo.TreeListViewInfo With {.PaintAppearance = Appearance}
-                Dim hh = If(mHeader.Visible, mHeader.Height, 0)
+                Dim hh = If(OptionsView.ShowColumns, mHeader.Height, 0)
                 vi.ViewRects.ColumnPanel = New Rectangle(0, 0, Width, hh)
                 vi.ViewRects.BandPanel = New Rectangle(0, 0, Width, 0)
                 vi.ViewRects.Rows = New Rectangle(0, hh, Width, Height - hh)
                 Dim spans = ColumnSpans()
-                Dim tn = View.TopNode
+                Dim tn = If(mUpdate > 0, Nothing, View.TopNode)
                 While tn IsNot Nothing AndAlso tn.Bounds.Top < View.ClientSize.Height
                     Dim row As New ViewInfo.RowInfo With {.Node = TryCast(tn.Tag, TreeListNode), .Bounds = New Rectangle(0, tn.Bounds.Y + hh, Width, tn.Bounds.Height)}
                     For Each kv In spans
