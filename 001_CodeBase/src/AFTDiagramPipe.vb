@@ -70,7 +70,15 @@ Friend Class AFTDiagramPipe
     Public Property LayerColor As Color = Color.Transparent
     Public Property LayerThickness As Integer = -1
     Public Property ColorBlend As System.Drawing.Drawing2D.ColorBlend
-    Public Property VisibleInLayer As Boolean = True
+    Public Property VisibleInLayer As Boolean
+        Get
+            Return Visible
+        End Get
+        Set(value As Boolean)
+            ' A pipe the layers hide is neither drawn nor picked.
+            Visible = value
+        End Set
+    End Property
 
 
 #Region "overrides"
@@ -340,7 +348,7 @@ Friend Class AFTDiagramPipe
     Private Selected As Boolean
 
     ''' <summary>
-    ''' The order matters. The base colour is set first, then the workspace link colour, then the
+    ''' The order matters. The base colour (or a layer's) is set first, then the workspace link colour, then the
     ''' selection highlight, then width and dash. The arrow sizes are taken from the final pen
     ''' width, so they must come last.
     ''' </summary>
@@ -366,6 +374,9 @@ Friend Class AFTDiagramPipe
             Else
                 If Me.Pen.Color <> CurrentColor Then Me.Pen.Color = CurrentColor
             End If
+            ' The colour a workspace layer gives the pipe is drawn over the base colour (not over
+            ' the selection highlight).
+            If Not Selected And Not LayerColor.Equals(Color.Transparent) Then Me.Pen.Color = LayerColor
             ' The workspace link colour applies only in the main workspace view and is not cached
             ' in CurrentColor, so other views keep the base colour.
             If view.Name = FORMWorkspace.DiagramWS.Name Then
@@ -380,12 +391,14 @@ Friend Class AFTDiagramPipe
                     Me.Pen.Color = view.PrimarySelectionColor
                     PaintLock = True
                 End If
-                ' A PipeThickness of -1 means the width comes from GetPipeThickness.
+                ' A PipeThickness of -1 means the width comes from GetPipeThickness; a layer's
+                ' thickness (LayerThickness, -1 for none) is drawn instead of either.
                 If AFTPipe.PipeThickness = -1 Then
                     Me.Pen.Width = GetPipeThickness(AFTPipe)
                 Else
                     Me.Pen.Width = AFTPipe.PipeThickness
                 End If
+                If LayerThickness > -1 Then Me.Pen.Width = LayerThickness
                 ' The closed dash style and width 2 apply only when ShowOnWorkspace is 5,
                 ' UseClosedSymbols is -1 and ModelStatus is 1, 3 or 4. Every other case forces
                 ' Solid so that a style from an earlier paint does not stay.

@@ -125,6 +125,7 @@ Partial Friend Class CJctCommon
             If Len(LabelStr) > 0 Then LabelStr = LabelStr & vbCrLf
             LabelStr = LabelStr & Name
         End If
+        LabelStr = AddLayerDisplayText(LabelStr, False, Number)
 
         With GoJunction.RENVEVIALabel
             If FORMMenus.tb_View_ShowObjectStatus.Pressed And Not Defined Then

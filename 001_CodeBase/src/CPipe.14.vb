@@ -475,6 +475,7 @@ Partial Friend Class CPipe
                     LabelStr = LabelStr & GetSizeSchedText(True, IsSizeShown, IsScheduleShown)
                 End If
 
+                LabelStr = AddLayerDisplayText(LabelStr, True, Number)
                 .Text = LabelStr
 
                 'Make sure the label is actually read
@@ -558,6 +559,7 @@ Partial Friend Class CPipe
                     LabelStr = LabelStr & GetSizeSchedText(True, IsSizeShown, IsScheduleShown)
                 End If
 
+                LabelStr = AddLayerDisplayText(LabelStr, True, Number)
                 .Text = LabelStr
 
                 'Make sure the label is actually read
@@ -639,6 +641,7 @@ Partial Friend Class CPipe
                         LabelStr = LabelStr & GetSizeSchedText(True, IsSizeShown, IsScheduleShown)
                     End If
 
+                    LabelStr = AddLayerDisplayText(LabelStr, True, Number)
                     .Text = LabelStr
 
                     'Make sure the label is actually read
@@ -685,6 +688,7 @@ Partial Friend Class CPipe
                         LabelStr = LabelStr & GetSizeSchedText(True, IsSizeShown, IsScheduleShown)
                     End If
 
+                    LabelStr = AddLayerDisplayText(LabelStr, True, Number)
                     .Text = LabelStr
 
                     'Make sure the label is actually read

@@ -105,9 +105,16 @@ Imports Northwoods.Go.Draw
     Public Property RENVEVIAPaintSelected As Boolean
 
     ''' <summary>
-    ''' Whether the workspace layers show the junction.
+    ''' Whether the workspace layers show the junction: one they hide is neither drawn nor picked.
     ''' </summary>
-    Public Property VisibleInLayer As Boolean = True
+    Public Property VisibleInLayer As Boolean
+        Get
+            Return Visible
+        End Get
+        Set(value As Boolean)
+            Visible = value
+        End Set
+    End Property
 
     ''' <summary>
     ''' The pipes met at the junction as "count:angle:angle...", each angle in whole degrees

@@ -933,19 +933,22 @@ Module Workspace_Layers_Module
                 PipeObj(PipeIndex).GoPipe.LayerColor = Color.Transparent
                 PipeObj(PipeIndex).GoPipe.ColorBlend = Nothing
                 PipeObj(PipeIndex).GoPipe.LayerThickness = -1
-                PipeObj(PipeIndex).GoPipe.VisibleInLayer = False
+                ' A pipe drawn since the layers were loaded has no row in the base layer yet and
+                ' stays shown, as the base layer shows every object.
+                PipeObj(PipeIndex).GoPipe.VisibleInLayer = WorkspaceLayersDS.LayerObject.FindByLayerIDLayerObjectTypeLayerObjectTag(1, objtypesEnum.objtypePipe, PipeObj(PipeIndex).Number) Is Nothing
                 PipeObj(PipeIndex).GoPipe.AFTLabel.Visible = False
             Next
 
             For JctIndex As Integer = 1 To MaxJctIndex
                 'set all jcts to the default for the layer.
-                JctObj(JctIndex).GoJunction.VisibleInLayer = False
+                JctObj(JctIndex).GoJunction.VisibleInLayer = WorkspaceLayersDS.LayerObject.FindByLayerIDLayerObjectTypeLayerObjectTag(1, objtypesEnum.objtypeJct, JctObj(JctIndex).Number) Is Nothing
                 JctObj(JctIndex).GoJunction.RENVEVIALabel.Visible = False
             Next
 
-            ' Annotations have no layer style. They are only hidden here and shown again below.
+            ' Annotations have no layer style. They are only hidden here (but for one drawn since
+            ' the layers were loaded) and shown again below.
             For AnnotationIndex As Integer = 1 To AnnotationMgr.NumAnnotations
-                AnnotationMgr(AnnotationIndex).GoAnnotation.Visible = False
+                AnnotationMgr(AnnotationIndex).GoAnnotation.Visible = WorkspaceLayersDS.LayerObject.FindByLayerIDLayerObjectTypeLayerObjectTag(1, objtypesEnum.objtypeAnnotation, AnnotationMgr(AnnotationIndex).ID) Is Nothing
             Next
 
             WorkspaceLayersDS.LayerSettingPipesJunctionsCombined.AcceptChanges()
@@ -1673,6 +1676,23 @@ Module Workspace_Layers_Module
                 Return .VRText & ToSTR(CSng(Value))
             End If
         End With
+    End Function
+
+    ''' <summary>
+    ''' The label text with the lines the visible standard layers give the pipe (IsPipe) or
+    ''' junction of tag Tag (GenerateAllSelectedDisplayTextValues) added below it, layer by layer.
+    ''' </summary>
+    Friend Function AddLayerDisplayText(ByVal LabelStr As String, ByVal IsPipe As Boolean, ByVal Tag As Integer) As String
+        For Each Layer As Workspace_Layers_DS.LayerRow In WorkspaceLayersDS.Layer.Select("", "layersort asc")
+            If Layer.LayerCategory <> LayerCategoryEnum.Standard Or Not Layer.LayerVisible Or Not DisplayTextSpecByLayer.ContainsKey(Layer.LayerID) Then Continue For
+            Dim Applied As Dictionary(Of Integer, ObjectDisplayText) = If(IsPipe, DisplayTextSpecByLayer(Layer.LayerID).AppliedPipeTags, DisplayTextSpecByLayer(Layer.LayerID).AppliedJctTags)
+            If Not Applied.ContainsKey(Tag) Then Continue For
+            For Each Line As String In Applied(Tag).DisplayTexts
+                If Len(LabelStr) > 0 Then LabelStr = LabelStr & vbCrLf
+                LabelStr = LabelStr & Line
+            Next
+        Next
+        Return LabelStr
     End Function
 
     Public Sub LayerApplySelectedTextParameters(Optional ByVal ObjType As objtypesEnum = objtypesEnum.objtypeBoth, _

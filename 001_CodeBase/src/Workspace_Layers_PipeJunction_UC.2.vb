@@ -162,8 +162,9 @@ Partial Public Class Workspace_Layers_PipeJunction_UC
             tbr_PipeThicknessDefault.Value = CurrentLayerSettingRow.PipeThickness
             clr_PipeColorHeader.EditValue = ColorTranslator.FromOle(CurrentLayerSettingRow.PipeColor)
             tbr_PipeThicknessHeader.Value = CurrentLayerSettingRow.PipeThickness
-            ' The junction header color has no stored value, so it starts Transparent.
-            clr_JctColorHeader.EditValue = Color.Transparent
+            ' The junction header shows the layer's junction color, Transparent for -1 (each
+            ' junction type's own default color).
+            clr_JctColorHeader.EditValue = If(CurrentLayerSettingRow.JunctionColor = -1, Color.Transparent, ColorTranslator.FromOle(CurrentLayerSettingRow.JunctionColor))
             tbr_JctSizeDefault.Value = CurrentLayerSettingRow.JunctionSize
             tbr_JctSizeHeader.Value = CurrentLayerSettingRow.JunctionSize
 
@@ -252,9 +253,9 @@ Partial Public Class Workspace_Layers_PipeJunction_UC
             'Update settings
             ThisLayerSettingsRow.PipeColor = ColorTranslator.ToOle(CType(clr_PipeColorDefault.EditValue, Color))
             ThisLayerSettingsRow.PipeThickness = tbr_PipeThicknessDefault.Value
-            ' JunctionColor is always written as -1, whatever is shown. The junction header color
-            ' is not loaded from it and starts Transparent.
-            ThisLayerSettingsRow.JunctionColor = -1
+            ' The junction header color is the layer's junction color; Transparent is written as -1,
+            ' each junction type's own default color.
+            ThisLayerSettingsRow.JunctionColor = If(CType(clr_JctColorHeader.EditValue, Color) = Color.Transparent, -1, ColorTranslator.ToOle(CType(clr_JctColorHeader.EditValue, Color)))
             ThisLayerSettingsRow.JunctionSize = tbr_JctSizeDefault.Value
             WorkspaceLayersDS.LayerSettingPipesJunctions.AcceptChanges()
 

@@ -481,6 +481,9 @@ Partial Public Class Workspace_Layers_UC
         If FORMWorkspace.WSAnimationWorker.IsBusy Then FORMWorkspace.WSAnimationWorker.CancelAsync()
 
         If Node.Level > 0 Then
+            ' Objects drawn since the layers were loaded join them first (as Reload Nodes), so the
+            ' window lists each with its layer style.
+            LayerAddOrRemoveItems(True)
             ' The setup form is created once and reused. Choosing a category row later hides it
             ' instead of disposing it.
             If frmWorkspaceLayersSetup Is Nothing Then

@@ -1,0 +1,98 @@
+' Workspace display: the layer options, annotations and Arrange, Orthogonal, from the main window's
+' commands behind the licence check, checked on the drawn workspace (the view's own picture).
+Public Class WorkspaceDisplayTests
+    Implements IDisposable
+
+    Public Sub New()
+        OpenMainWindow()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        CloseMainWindow()
+    End Sub
+
+    Private Const Hidden As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+
+    ' The base layer's options, opened by a click on its options cell: all pipes given the colour
+    ' (0, 160, 0) and the pipes' Mass Flow Rate shown. The pipe is drawn in that colour and its label
+    ' shows the flow with its units. Hand flow, laminar isothermal flow of air (Hagen-Poiseuille with
+    ' the density P/RT, mu 1.81E-5 Pa s, R 287.05 J/kg K, 293.15 K, D 0.01524 m, L 304.8 m):
+    ' m = pi D^4 (P1^2 - P2^2) / (256 mu L R T) = pi 0.01524^4 (102043^2 - 101353^2) / (256 1.81E-5
+    ' 304.8 287.05 293.15) = 2.0000E-4 kg/s = 4.409E-4 lbm/sec (Re 923).
+    <Fact>
+    Public Sub LayerOptionsColourAndResultAreDrawn()
+        FORMMDI.MNU_FileNew()
+        BuildTwoPressureModel()
+        FORMMDI.MNU_AnalysisRun()
+        Dim Layers As Workspace_Layers_UC = FORMMDI.WorkspaceLayers
+        FORMMDI.DockLayer.DockManager1.ActivePanel = FORMMDI.DockLayer.DockPanel1
+        FORMMDIControls.tabTop.SelectedTabPage = FORMMDIControls.tbLayers
+        Dim Tree As DevExpress.XtraTreeList.TreeList = Layers.TreeList_Layer
+        Tree.FocusedNode = Tree.Nodes(1).Nodes(0) ' the row the click is on
+        Dim Cell As Drawing.Rectangle = Tree.ViewInfo.RowsInfo(Tree.FocusedNode).Cells.First(Function(c) c.Column Is Layers.cl_Options).Bounds
+        GetType(Control).GetMethod("OnMouseDown", Hidden).Invoke(Tree, New Object() {New MouseEventArgs(MouseButtons.Left, 1, Cell.X + Cell.Width \ 2, Cell.Y + Cell.Height \ 2, 0)})
+        Dim Setup As Workspace_Layers_Setup_Form = Layers.frmWorkspaceLayersSetup
+        Assert.True(Setup.Visible)
+
+        Setup.UC_PipeJunctions.tb_PipesAll.PerformClick()
+        AnswerColor(Drawing.Color.FromArgb(0, 160, 0))
+        Setup.UC_PipeJunctions.clr_PipeColorHeader.PerformClick()
+        Setup.AccordionControl.Controls.OfType(Of Button)().First(Function(b) b.Tag Is Setup.ACC_TextParameters_Pipe).PerformClick()
+        Dim List As AFTCheckedListBox = Setup.UC_DisplayTextControl.LST_Parameters
+        List.SetItemChecked(Enumerable.Range(0, List.Items.Count).First(Function(i) List.Items(i).ToString() = "Mass Flow Rate"), True)
+        Setup.BTN_OK.PerformClick()
+
+        ' A click on empty workspace takes the new pipe's selection highlight off.
+        Dim Middle As New Drawing.PointF((JctCentre(1).X + JctCentre(2).X) / 2, JctCentre(1).Y)
+        Dim Empty As New Drawing.PointF(Middle.X, Middle.Y + 200)
+        Mouse(1, Empty, Empty)
+        Assert.Equal(Drawing.Color.FromArgb(0, 160, 0).ToArgb(), Drawn(Middle).ToArgb())
+        Dim Label As String = PipeObj(1).GoPipe.AFTLabel.Text
+        Dim Line As String = Label.Split({vbCrLf}, StringSplitOptions.None).Last()
+        Assert.StartsWith("m'=", Line)
+        Assert.EndsWith(" lbm/sec", Line)
+        Assert.InRange(CDbl(Val(Line.Substring(3))), 0.0004409 * 0.98, 0.0004409 * 1.02)
+    End Sub
+
+    ' Chooses Colour in the next colour dialog, as the user does in it.
+    Private Shared Sub AnswerColor(ByVal Colour As Drawing.Color)
+        Dim Poll As New Timer With {.Interval = 20}
+        AddHandler Poll.Tick, Sub()
+                                  For Each f As Form In Application.OpenForms
+                                      Dim Owner As Reflection.FieldInfo = f.GetType().GetField("owner", Hidden)
+                                      If f.Visible AndAlso Owner IsNot Nothing AndAlso TypeOf Owner.GetValue(f) Is ColorDialog Then
+                                          Poll.Stop()
+                                          CType(Owner.GetValue(f), ColorDialog).Color = Colour
+                                          f.DialogResult = DialogResult.OK
+                                          Exit For
+                                      End If
+                                  Next
+                              End Sub
+        Poll.Start()
+    End Sub
+
+    Private Shared Function JctCentre(ByVal Tag As Integer) As Drawing.PointF
+        Return JctObj(JctIndexFromTag(Tag)).GoJunction.Image.Center
+    End Function
+
+    ''' <summary>
+    ''' The left button on the workspace, through the view's own handling: pressed (Clicks times)
+    ''' at the first document point, moved through the next ones and let go at the last.
+    ''' </summary>
+    Private Shared Sub Mouse(ByVal Clicks As Integer, ByVal ParamArray At() As Drawing.PointF)
+        For i As Integer = 0 To At.Length - 1
+            Dim Point As Drawing.Point = FORMWorkspace.DiagramWS.ConvertDocToView(At(i))
+            Dim Kind As String = If(i = 0, "Down", If(i = At.Length - 1, "Up", "Move"))
+            GetType(Control).GetMethod("OnMouse" & Kind, Hidden).Invoke(FORMWorkspace.DiagramWS, New Object() {New MouseEventArgs(MouseButtons.Left, If(i = 0, Clicks, 0), Point.X, Point.Y, 0)})
+        Next
+    End Sub
+
+    ' The colour the workspace draws at a document point (its own picture of what it shows).
+    Private Shared Function Drawn(ByVal At As Drawing.PointF) As Drawing.Color
+        Dim Point As Drawing.Point = FORMWorkspace.DiagramWS.ConvertDocToView(At)
+        Using Picture As Drawing.Bitmap = FORMWorkspace.DiagramWS.GetBitmap()
+            Return Picture.GetPixel(Point.X, Point.Y)
+        End Using
+    End Function
+
+End Class
