@@ -300,6 +300,53 @@ Friend Class AFTDiagramAnnotation
     End Property
 
 
+    ''' <summary>
+    ''' The note has no child objects: it draws itself (Paint) and is picked anywhere in its box.
+    ''' </summary>
+    Public Sub New()
+        PickableBackground = True
+    End Sub
+
+    ''' <summary>
+    ''' Draws the note: with BorderShow its box (a rectangle, an ellipse or a box with corners of
+    ''' radius BorderCornerRadius, by BorderShape) filled with BackgroundColor and edged in
+    ''' borderColor, BorderWidth and borderStyle; then its image; then, with ShowText, its text in
+    ''' TextFont and TextColor, placed by the annotation's ContentAlignment within the box (within
+    ''' the rectangle inscribed in an ellipse).
+    ''' </summary>
+    Public Overrides Sub Paint(ByVal g As System.Drawing.Graphics, ByVal view As GoView)
+        Dim r As RectangleF = Bounds
+        Dim TextRect As RectangleF = r
+        If mBorderShape = AnnotationLineEnum.aEllipse Then TextRect = GetEllipseRectangle(r.X, r.Y, r.Width, r.Height, CInt(mBorderWidth))
+        If mBorderShow Then
+            Dim Edge As New Pen(mBorderColor, mBorderWidth)
+            Edge.DashStyle = mBorderStyle
+            Dim Fill As New SolidBrush(mBackgroundColor)
+            Select Case mBorderShape
+                Case AnnotationLineEnum.aEllipse
+                    g.FillEllipse(Fill, r)
+                    g.DrawEllipse(Edge, r)
+                Case AnnotationLineEnum.aRoundBox
+                    FillRoundedRectangle(g, Fill, r.X, r.Y, r.Width, r.Height, mBorderCornerRadius * 2)
+                    DrawRoundedRectangle(g, Edge, r.X, r.Y, r.Width, r.Height, mBorderCornerRadius * 2)
+                Case Else
+                    g.FillRectangle(Fill, r)
+                    g.DrawRectangle(Edge, r.X, r.Y, r.Width, r.Height)
+            End Select
+        End If
+        DrawBitmap(g, TextRect)
+        If mShowText And mfont IsNot Nothing And mtext <> "" Then
+            Dim Format As New StringFormat
+            Dim Align As Integer = If(mAnnotation Is Nothing, System.Drawing.ContentAlignment.MiddleCenter, mAnnotation.ContentAlignment)
+            ' ContentAlignment runs 1, 2, 4 (left, centre, right) in the top row, times 16 in the
+            ' middle row and 256 in the bottom row: row and column give Near, Center or Far.
+            Dim Row As Integer = If(Align < 16, 0, If(Align < 256, 1, 2))
+            Format.LineAlignment = CType(Row, StringAlignment)
+            Format.Alignment = CType(Math.Log(Align / 16 ^ Row, 2), StringAlignment)
+            g.DrawString(mtext, mfont, New SolidBrush(mTextColor), TextRect, Format)
+        End If
+    End Sub
+
     Public Overrides ReadOnly Property SelectionObject() As GoObject
         Get
             Return Me

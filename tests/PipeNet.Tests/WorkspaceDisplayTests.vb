@@ -54,6 +54,36 @@ Public Class WorkspaceDisplayTests
         Assert.InRange(CDbl(Val(Line.Substring(3))), 0.0004409 * 0.98, 0.0004409 * 1.02)
     End Sub
 
+    ' Edit, Create Annotation and a box dragged from (200, 200) to (300, 260), given the text
+    ' "Note" and the fill (255, 255, 0) in the annotation window: the box is drawn in its fill
+    ' (inside its corner, at (205, 205)), a click at its centre (250, 230) picks it, a drag by
+    ' (64, 0) moves it to left 264, and a double-click at the new centre (314, 230) opens its window
+    ' again, with its text.
+    <Fact>
+    Public Sub AnnotationIsDrawnPickedDraggedAndReopened()
+        FORMMDI.MNU_EditCreateAnnotation()
+        Dialogs.Answer(Of AnnotationForm)(Sub(f)
+                                                f.txtLabel.Text = "Note"
+                                                AnswerColor(Drawing.Color.FromArgb(255, 255, 0))
+                                                f.BTN_SelectColor_Fill.PerformClick()
+                                                f.BTN_OK.PerformClick()
+                                            End Sub)
+        Mouse(1, New Drawing.PointF(200, 200), New Drawing.PointF(300, 260), New Drawing.PointF(300, 260))
+        Dim Note As AFTDiagramAnnotation = AnnotationMgr(1).GoAnnotation
+        Assert.Equal(Drawing.Color.FromArgb(255, 255, 0).ToArgb(), Drawn(New Drawing.PointF(205, 205)).ToArgb())
+        Mouse(1, New Drawing.PointF(250, 230), New Drawing.PointF(250, 230))
+        Assert.True(FORMWorkspace.DiagramWS.Selection.Contains(Note))
+        Mouse(1, New Drawing.PointF(250, 230), New Drawing.PointF(314, 230), New Drawing.PointF(314, 230))
+        Assert.Equal(New Drawing.RectangleF(264, 200, 100, 60), Note.Bounds)
+        Dim Text As String = ""
+        Dialogs.Answer(Of AnnotationForm)(Sub(f)
+                                                Text = f.txtLabel.Text
+                                                f.BTN_Cancel.PerformClick()
+                                            End Sub)
+        Mouse(2, New Drawing.PointF(314, 230), New Drawing.PointF(314, 230))
+        Assert.Equal("Note", Text)
+    End Sub
+
     ' Chooses Colour in the next colour dialog, as the user does in it.
     Private Shared Sub AnswerColor(ByVal Colour As Drawing.Color)
         Dim Poll As New Timer With {.Interval = 20}
