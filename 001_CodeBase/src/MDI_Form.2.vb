@@ -384,9 +384,13 @@ Partial Public Class MDI_Form
         TempForm.SetUpGroupManagerForm(False, CGroup.grouptypeEnum.grouptypeGeneral)
     End Sub
 
+    ''' <summary>
+    ''' The selected junction (the command needs one) takes the icon, colour and rotation chosen in
+    ''' the icon window, as its property window's Change Icon gives them, and is redrawn with it.
+    ''' </summary>
     Public Sub MNU_Edit_SelectIcon()
-        Dim frmIcon As New IconForm
-        frmIcon.ShowDialog(Me)
+        ChangeJctIcon(New PictureBox, JctObj(SelectJctArray(1)))
+        UpdateJctImages()
     End Sub
 
 #End Region
