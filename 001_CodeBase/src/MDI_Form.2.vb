@@ -202,6 +202,11 @@ Partial Public Class MDI_Form
     End Sub
 
     Public Sub MNU_FileLoadBackgroundPicture()
+        ' With a picture loaded the command is Unload Background Picture: the picture is cleared.
+        If FORMWorkspace.BackgroundPictureExists Then
+            FORMWorkspace.BackgroundPicturePath = ""
+            Exit Sub
+        End If
         With CMDialogOpen
             .Filter = "Pictures (*.bmp;*.jpg;*.gif;*.png;*.wmf)|*.bmp;*.jpg;*.gif;*.png;*.wmf"
             .FileName = ""
