@@ -82,6 +82,13 @@ Partial Module WORKMOD
         If State = True Then
             COMPDATA.WorkspacePref.PipeDrawMode = COMPDATA.PipeDrawModeEnum.Orthogonal
             FORMWorkspace.DiagramWS.AFTPipeDrawStyle = AFTDiagram.AFTPipeDrawStyleEnum.Orthogonal
+            ' Turned on by the user, the mode converts all non-orthogonal pipes, as asked above.
+            If Not SuppressQuestion Then
+                For PipeIndex As Integer = 1 To MaxPipeIndex
+                    PipeObj(PipeIndex).GoPipe.MakeOrthogonal()
+                Next
+                WorkspaceChangeFlag = True
+            End If
         Else
             COMPDATA.WorkspacePref.PipeDrawMode = COMPDATA.PipeDrawModeEnum.Line
             FORMWorkspace.DiagramWS.AFTPipeDrawStyle = AFTDiagram.AFTPipeDrawStyleEnum.line

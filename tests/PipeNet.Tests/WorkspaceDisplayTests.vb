@@ -84,6 +84,30 @@ Public Class WorkspaceDisplayTests
         Assert.Equal("Note", Text)
     End Sub
 
+    ' Arrange, Orthogonal, answered OK, turns the pipe from J2 (416, 96) to a branch J3 at
+    ' (288, 288), icon centres, into two legs: down from J2 to the corner (416, 288), then across
+    ' to J3.
+    <Fact>
+    Public Sub OrthogonalConvertsThePipes()
+        BuildTwoPressureModel()
+        With New AFTAPI.AFTAPIService
+            Assert.Equal("", .AFTAPIAddJctByCoords(JunctionTypeEnum.BRANCH, 3, 300, 300))
+            Assert.Equal("", .AFTAPIAddPipe(2, 2, 3))
+        End With
+        AutoConnectAll(False)
+        Dialogs.Answer(Of GeneralOptionsForm)(Sub(f) f.BTN_OK.PerformClick())
+        FORMMDI.MNU_ArrangeOrthogonal()
+        Dim J2 As Drawing.PointF = JctCentre(2), J3 As Drawing.PointF = JctCentre(3)
+        With PipeObj(2).GoPipe.RealLink
+            Assert.Equal({J2, New Drawing.PointF(J2.X, J3.Y), J3}, Enumerable.Range(0, .PointsCount).Select(Function(i) .GetPoint(i)).ToArray())
+        End With
+        ' Drawn so, in the pipe colour (128, 128, 128) once the new pipe's selection is taken off,
+        ' and no longer across the diagonal's middle.
+        Mouse(1, New Drawing.PointF(600, 500), New Drawing.PointF(600, 500))
+        Assert.Equal(Drawing.Color.Gray.ToArgb(), Drawn(New Drawing.PointF(J2.X, (J2.Y + J3.Y) / 2)).ToArgb())
+        Assert.Equal(Drawing.Color.White.ToArgb(), Drawn(New Drawing.PointF((J2.X + J3.X) / 2, (J2.Y + J3.Y) / 2)).ToArgb())
+    End Sub
+
     ' Chooses Colour in the next colour dialog, as the user does in it.
     Private Shared Sub AnswerColor(ByVal Colour As Drawing.Color)
         Dim Poll As New Timer With {.Interval = 20}
