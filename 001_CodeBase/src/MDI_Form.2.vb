@@ -349,9 +349,28 @@ Partial Public Class MDI_Form
     End Sub
 
     ''' <summary>
-    ''' Results to initial guesses: this version has no routine for it.
+    ''' Results to initial guesses, the converse of Clear Initial: each pipe's initial flow is its
+    ''' mass flow and each junction's initial pressure its stagnation pressure, as the output
+    ''' window shows them (at its time step after a time simulation).
     ''' </summary>
     Public Sub MNU_EditTransfer()
+        Dim Flows() As Double = Nothing
+        Dim Pressures() As Double = Nothing
+        If OutputData.IsThereOutput = 0 Then Exit Sub
+        GetPipeOutputVars(Flows, PipeOutputParameters.OUT_PIPE_MDOT, "lbm/sec", -1, False, True, OutputTimeStep)
+        GetJctOutputVars(Pressures, JctOutputParameters.OUT_JCT_PO_IN, "psia", -1, True, OutputTimeStep)
+        For p As Integer = 1 To MaxPipeIndex
+            If PipeObj(p) Is Nothing Then Continue For
+            PipeObj(p).InitialFlowType = FlowTypeEnum.TYPE_MASSFLOW
+            PipeObj(p).InitialFlow = Flows(p)
+            PipeObj(p).InitialFlowUnits = "lbm/sec"
+        Next p
+        For j As Integer = 1 To MaxJctIndex
+            If JctObj(j) Is Nothing Then Continue For
+            JctObj(j).InitialPressureType = 1
+            JctObj(j).InitialPressure = Pressures(j)
+            JctObj(j).InitialPressureUnits = "psia"
+        Next j
     End Sub
 
     Public Sub MNU_EditClearInitial()

@@ -460,4 +460,26 @@ Public Class GraphOutputTests
         Wb.Close(False)
     End Sub
 
+    ' Edit, Transfer Results to Initial after the branch model's run (RunBranchModel). Hand, more
+    ' closely (isothermal flow, Colebrook, mu 1.2185E-5 lbm/ft-s, the three pipes solved together
+    ' by bisection on the branch pressure): the branch at 15.0926 psia, pipe 1 0.011886 lbm/s (Re
+    ' 12420, f 0.02918), pipe 3 0.008792 lbm/s (2 %, as pipe 2 flows at Re 3390, where the
+    ' hand takes Colebrook); the branch window shows its initial pressure.
+    <Fact>
+    Public Sub TransferResultsToInitialSetsEachPipesFlowAndJunctionsPressure()
+        RunBranchModel()
+        FORMMDI.MNU_EditTransfer()
+        Assert.InRange(PipeObj(PipeIndexFromTag(1)).InitialFlow, 0.011886 * 0.98, 0.011886 * 1.02)
+        Assert.InRange(PipeObj(PipeIndexFromTag(3)).InitialFlow, 0.008792 * 0.98, 0.008792 * 1.02)
+        Dim Shown As String = Nothing
+        Dialogs.Answer(Of BranchForm)(Sub(f)
+                                          Shown = f.TXT_InitialPressure.Text & " " & f.CMB_InitialPressureUnits.Text
+                                          f.BTN_Cancel.PerformClick()
+                                      End Sub)
+        FORMWorkspace.WorkspaceJctIndex = JctIndexFromTag(2)
+        OpenSpecWindow()
+        Assert.EndsWith(" psia", Shown)
+        Assert.InRange(CDbl(Shown.Split(" "c)(0)), 15.0926 - 0.01, 15.0926 + 0.01)
+    End Sub
+
 End Class
