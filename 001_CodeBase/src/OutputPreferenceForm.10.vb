@@ -332,6 +332,8 @@ Partial Friend Class OutputPreferenceForm
             ' ScrollFlag is 0 only while the scroll bar is moved from here, and -1 the rest of the
             ' time.
             ScrollFlag = 0
+            ' An item just added is selected before its adder pads the scroll bar's maximum.
+            VSC_DeltaList.Maximum = Math.Max(VSC_DeltaList.Maximum, LST_Deltas.SelectedIndex + VSC_DeltaList.LargeChange - 1)
             VSC_DeltaList.Value = LST_Deltas.SelectedIndex
             ScrollFlag = -1
         End If

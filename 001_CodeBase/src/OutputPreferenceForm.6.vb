@@ -305,6 +305,8 @@ Partial Friend Class OutputPreferenceForm
 
         ' JctDeltas(0) is a scratch entry overwritten on every add. It only gives
         ' BuildDeltaString(0) something to format for the list text.
+        ' A new model has no deltas stored yet.
+        If JctDeltas Is Nothing Then ReDim JctDeltas(0)
         JctDeltas(0).DeltaType = CMB_Parameters.AFTListSelectedValue
         JctDeltas(0).JctDeltaUnits = CMB_Units.AFTListSelectedNameText
 

@@ -53,7 +53,7 @@ Partial Module SolveMod
     ''' <summary>
     ''' Fills the output window's general information list, and its pipe and junction tables with
     ''' the parameters chosen in the output control (OutputData.DisplayOrderPipe and
-    ''' DisplayOrderJct), one row per object in number order.
+    ''' DisplayOrderJct), one row per object shown in number order.
     ''' </summary>
     Public Sub ViewResults(ByVal CalledFromStart As Boolean, ByVal PrintOnly As Boolean, ByVal UpdateWindows As Boolean, ByVal TimeStep As Integer)
         If FORMOutput Is Nothing Then Exit Sub
@@ -73,18 +73,15 @@ Partial Module SolveMod
             If Not .TAB_PipeOutput.TabPages.Contains(.TAB_Pipes) Then .TAB_PipeOutput.TabPages.Add(.TAB_Pipes)
             If Not .TAB_JunctionOutput.TabPages.Contains(.TAB_All_Junctions) Then .TAB_JunctionOutput.TabPages.Add(.TAB_All_Junctions)
             .TAB_GeneralOutput.Visible = True : .TAB_PipeOutput.Visible = True : .TAB_JunctionOutput.Visible = True
-            ' The general information: solution control, fluid and system properties.
-            .LST_GeneralOutput.Items.Clear()
-            Call GeneralSolutionControlInfo(.LST_GeneralOutput)
-            Call GeneralFluidInfo_Arrow(.LST_GeneralOutput)
-            Call GeneralSystemInfo(.LST_GeneralOutput)
+            ' The general information: the blocks chosen in the output control.
+            Call FillGeneralOutput(.LST_GeneralOutput)
             ' The junction tables: every junction on the All Junctions page (tag 0), and the junctions of
             ' each type in the model on a page of their own, tagged with the type, as the unit change and
             ' the column drag find them.
             .TAB_All_Junctions.Tag = "0"
             .GRDLST_JunctionOutput(0).Parent = .TAB_All_Junctions : .GRDLST_JunctionOutput(0).Dock = DockStyle.Fill : .GRDLST_JunctionOutput(0).Visible = True
             For JctType As Integer = 1 To .GRDLST_JunctionOutput.Count - 1
-                If Not JctOutputOrder.Skip(1).Any(Function(j) JctObj(j).JctType = JctType) Then Continue For
+                If Not ShownOutputObjs(JctOutputOrder, False).Skip(1).Any(Function(j) JctObj(j).JctType = JctType) Then Continue For
                 Call FillOutputTable(.GRDLST_JunctionOutput(JctType), False, JctType)
                 ShowOnOwnPage(.TAB_JunctionOutput, .GRDLST_JunctionOutput(JctType), "TAB_Junctions" & JctType, JunctionTypeText(JctType))
                 .GRDLST_JunctionOutput(JctType).Parent.Tag = CStr(JctType)
@@ -122,15 +119,16 @@ Partial Module SolveMod
         Dim Units As String
 
         If Grid Is Nothing Then Exit Sub
+        ' The rows are the objects ticked in the output control's Show Pipes/Jcts lists.
         If IsPipe Then
             Order = OutputData.DisplayOrderPipe
             Params = PipeOutputParams
-            Objs = PipeOutputOrder
+            Objs = ShownOutputObjs(PipeOutputOrder, True)
         Else
             Order = OutputData.DisplayOrderJct
             Params = JctOutputParams
             ' A junction type (above 0) keeps the junctions of that type.
-            Objs = (New Integer() {0}).Concat(JctOutputOrder.Skip(1).Where(Function(j) JctType = 0 OrElse JctObj(j).JctType = JctType)).ToArray()
+            Objs = ShownOutputObjs(JctOutputOrder, False).Where(Function(j) j = 0 OrElse JctType = 0 OrElse JctObj(j).JctType = JctType).ToArray()
         End If
         NumObjs = Objs.GetUpperBound(0)
         ' The display orders are 1-based: entry 0 holds no parameter.
@@ -182,9 +180,12 @@ Partial Module SolveMod
                 Else
                     GetJctOutputVars(Values, ParamID, Units, -1, True, OutputTimeStep, False, 3)
                 End If
+                ' In the output number format, on the column's smallest and largest magnitudes.
+                Dim Low, High As Double
+                If NumObjs > 0 Then Find_MaxMin_AbsoluteValues_In_Array(Objs.Select(Function(i) Values(i)).ToArray(), NumObjs, High, Low)
                 For r = 1 To NumObjs
                     Idx = Objs(r)
-                    .set_TextMatrix(r, c, FormatNumber(Values(Idx), OutputData.Digits, TriState.True, TriState.False, TriState.False))
+                    .set_TextMatrix(r, c, OutputNumberText(Values(Idx), Low, High))
                 Next r
             Next c
         End With
@@ -277,12 +278,23 @@ Partial Module SolveMod
     ''' row x shows what row Order(x) showed: PipeOutputOrder or JctOutputOrder follow it.
     ''' </summary>
     Public Sub ReOrderMSOutputObj(ByVal ObjType As objtypesEnum, ByVal Order() As Integer)
+        ' The rows are the shown objects (ShownOutputObjs); the others keep their places after them.
         If ObjType = objtypesEnum.objtypePipe Then
-            PipeOutputOrder = (New Integer() {0}).Concat(Order.Skip(1).Take(PipeOutputOrder.GetUpperBound(0)).Select(Function(r) PipeOutputOrder(r))).ToArray()
+            Dim Rows() As Integer = ShownOutputObjs(PipeOutputOrder, True)
+            PipeOutputOrder = (New Integer() {0}).Concat(Order.Skip(1).Take(Rows.GetUpperBound(0)).Select(Function(r) Rows(r))).Concat(PipeOutputOrder.Except(Rows)).ToArray()
         ElseIf ObjType = objtypesEnum.objtypeJct Then
-            JctOutputOrder = (New Integer() {0}).Concat(Order.Skip(1).Take(JctOutputOrder.GetUpperBound(0)).Select(Function(r) JctOutputOrder(r))).ToArray()
+            Dim Rows() As Integer = ShownOutputObjs(JctOutputOrder, False)
+            JctOutputOrder = (New Integer() {0}).Concat(Order.Skip(1).Take(Rows.GetUpperBound(0)).Select(Function(r) Rows(r))).Concat(JctOutputOrder.Except(Rows)).ToArray()
         End If
     End Sub
+
+    ''' <summary>
+    ''' The pipes (IsPipe) or junctions of Order (1-based, entry 0 kept) that are shown in output
+    ''' (ShowInOutput, ticked in the output control's Show Pipes/Jcts lists), in that order.
+    ''' </summary>
+    Private Function ShownOutputObjs(ByVal Order() As Integer, ByVal IsPipe As Boolean) As Integer()
+        Return (New Integer() {0}).Concat(Order.Skip(1).Where(Function(i) If(IsPipe, PipeObj(i).ShowInOutput, JctObj(i).ShowInOutput) <> 0)).ToArray()
+    End Function
 
     ''' <summary>1 when JctIndex is at the upstream end of the pipe, 2 when at the downstream end, 0 otherwise.</summary>
     Public Function FindPipeEndpoint(ByVal PipeIndex As Integer, ByVal JctIndex As Integer) As Integer

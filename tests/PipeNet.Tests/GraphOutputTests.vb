@@ -482,4 +482,28 @@ Public Class GraphOutputTests
         Assert.InRange(CDbl(Shown.Split(" "c)(0)), 15.0926 - 0.01, 15.0926 + 0.01)
     End Sub
 
+    ' The output control's Show Pipes/Jcts lists without pipe 2 and junction 3, a typed title and
+    ' Use Exponent: the tables show pipes 1 and 3 and junctions 1, 2 and 4, the general list the
+    ' title, and pipe 1's mass flow as d.dddE-02 lbm/s, within 1 % of the hand 0.011886 above.
+    <Fact>
+    Public Sub OutputControlShowsTheTickedObjectsTheTitleAndExponents()
+        RunBranchModel()
+        Dialogs.Answer(Of OutputPreferenceForm)(Sub(frm)
+                                                    frm.LST_ShowPipes.AFTListSetCheckedItem(PipeIndexFromTag(2), False)
+                                                    frm.LST_ShowJcts.AFTListSetCheckedItem(JctIndexFromTag(3), False)
+                                                    frm.TXT_Title.Text = "Branch study"
+                                                    frm.CHK_UseExponent.Checked = True
+                                                    frm.BTN_OK.PerformClick()
+                                                End Sub)
+        FORMMDI.MNU_AnalysisOutput()
+        Assert.Empty(Dialogs.Messages)
+        Dim Numbers = Function(Grid As RENVEVIAGrid) String.Join(",", Enumerable.Range(1, Grid.Rows - 1).Select(Function(r) Grid.TextMatrix(r, 0)))
+        Assert.Equal("1,3", Numbers(FORMOutput.GRD_PipeOutput))
+        Assert.Equal("1,2,4", Numbers(FORMOutput.GRDLST_JunctionOutput(0)))
+        Assert.Contains("Title: Branch study", FORMOutput.LST_GeneralOutput.Items.Cast(Of Object).Select(Function(i) i.ToString()))
+        Dim Flow As String = FORMOutput.GRD_PipeOutput.TextMatrix(1, ColumnOf(FORMOutput.GRD_PipeOutput, "Mass Flow Rate"))
+        Assert.Matches("^\d\.\d{3}E-02$", Flow)
+        Assert.InRange(CDbl(Flow), 0.011886 * 0.99, 0.011886 * 1.01)
+    End Sub
+
 End Class

@@ -1,0 +1,141 @@
+Option Compare Text
+Option Explicit On
+
+''' <summary>
+''' The output window's general list blocks that the output control's General page and Junction
+''' Deltas choose.
+''' </summary>
+Partial Module SolveMod
+
+    ''' <summary>
+    ''' The general list: the blocks ticked on the output control's General page (title and file
+    ''' name, iterations and tolerances, model fluid data, overall pressures, temperatures and
+    ''' flows, the detailed junction lines), then the junction deltas.
+    ''' </summary>
+    Private Sub FillGeneralOutput(ByVal List1 As ListBox)
+        List1.Items.Clear()
+        If OutputData.TitleFileName <> 0 Then
+            List1.Items.Add("Title: " & Trim(OutputData.Title))
+            List1.Items.Add("Input File: " & ProjectPathName)
+        End If
+        If OutputData.IterToler <> 0 Then
+            Call GeneralSolutionControlInfo(List1)
+            List1.Items.Add("Total Iterations= " & ToSTR(SolverIterations))
+        End If
+        If OutputData.ModFluid <> 0 Then
+            Call GeneralFluidInfo_Arrow(List1)
+            Call GeneralSystemInfo(List1)
+        End If
+        If OutputData.OverallPTF <> 0 Then Call GeneralOverallInfo(List1)
+        Call GeneralDetailInfo(List1)
+        For d As Integer = 1 To NumJctDeltas
+            List1.Items.Add(JctDeltaText(JctDeltas(d)))
+        Next d
+    End Sub
+
+    ''' <summary>The text of an output table's Value, in a column whose magnitudes run from Low to High.</summary>
+    Private Function OutputNumberText(ByVal Value As Double, ByVal Low As Double, ByVal High As Double) As String
+        ' Exponents or a decimal alignment other than the default one are the output number
+        ' format's (FormattedNumber), on the column's smallest and largest magnitudes.
+        If OutputData.Exponential <> 0 Or OutputData.DecAlign > 0 Then Return FormattedNumber(Value, Low, High, OutputData.Digits)
+        Return FormatNumber(Value, OutputData.Digits, TriState.True, TriState.False, TriState.False)
+    End Function
+
+    ''' <summary>
+    ''' The highest and lowest static pressure and temperature at the pipe ends (in the units the
+    ''' pipe table shows them, with the pipe end), and the total flow into and out of the model
+    ''' (the junctions' net flows, in the junction table's units).
+    ''' </summary>
+    Private Sub GeneralOverallInfo(ByVal List1 As ListBox)
+        Dim Values() As Double = Nothing
+        List1.Items.Add(" ")
+        For Each Param As Integer In {PipeOutputParameters.OUT_PIPE_P_IN, PipeOutputParameters.OUT_PIPE_T_IN}
+            Dim Name As String = If(Param = PipeOutputParameters.OUT_PIPE_P_IN, "Static Pressure", "Static Temperature")
+            Dim Units As String = GetOutputUnitsForType(objtypesEnum.objtypePipe, Param)
+            Dim Ends As New List(Of KeyValuePair(Of Double, String))
+            For Each EndParam As Integer In {Param, Param + 1}
+                Dim EndName As String = If(EndParam = Param, " Inlet", " Outlet")
+                GetPipeOutputVars(Values, EndParam, Units, -1, False, True, OutputTimeStep)
+                For Each p As Integer In PipeOutputOrder.Skip(1)
+                    Ends.Add(New KeyValuePair(Of Double, String)(Values(p), PipeObj(p).NumberAndName(True, 1) & EndName))
+                Next p
+            Next EndParam
+            If Ends.Count = 0 Then Continue For
+            Ends.Sort(Function(a, b) a.Key.CompareTo(b.Key))
+            List1.Items.Add("Maximum " & Name & "= " & OutputNumberText(Ends.Last().Key, Ends.Last().Key, Ends.Last().Key) & " " & Units & " (" & Ends.Last().Value & ")")
+            List1.Items.Add("Minimum " & Name & "= " & OutputNumberText(Ends(0).Key, Ends(0).Key, Ends(0).Key) & " " & Units & " (" & Ends(0).Value & ")")
+        Next Param
+        Dim FlowUnits As String = GetOutputUnitsForType(objtypesEnum.objtypeJct, JctOutputParameters.OUT_JCT_MASS_FLOW)
+        GetJctOutputVars(Values, JctOutputParameters.OUT_JCT_MASS_FLOW, FlowUnits, -1, True, OutputTimeStep)
+        Dim Inflow As Double = JctOutputOrder.Skip(1).Sum(Function(j) Math.Max(Values(j), 0))
+        Dim Outflow As Double = -JctOutputOrder.Skip(1).Sum(Function(j) Math.Min(Values(j), 0))
+        List1.Items.Add("Total Inflow= " & OutputNumberText(Inflow, Inflow, Inflow) & " " & FlowUnits)
+        List1.Items.Add("Total Outflow= " & OutputNumberText(Outflow, Outflow, Outflow) & " " & FlowUnits)
+    End Sub
+
+    ''' <summary>
+    ''' The detailed compressor/fan, valve (of the valve kinds ticked), heat exchanger and tank
+    ''' lines ticked on the output control's General page: a line for each such junction shown,
+    ''' with the parameters of its kind's summary table in their units.
+    ''' </summary>
+    Private Sub GeneralDetailInfo(ByVal List1 As ListBox)
+        Dim Kinds() As JunctionTypeEnum = {JunctionTypeEnum.PUMP, JunctionTypeEnum.CONTROL_VALVE, JunctionTypeEnum.RELIEF_VALVE, JunctionTypeEnum.CHECK_VALVE, JunctionTypeEnum.VALVE, JunctionTypeEnum.THREE_WAY_VALVE, JunctionTypeEnum.HEAT_EXCH, JunctionTypeEnum.TANK}
+        Dim Valves As Integer = OutputData.ValveDetail
+        Dim Ticked() As Integer = {OutputData.PumpDetail, Valves And OutputData.ShowControlValves, Valves And OutputData.ShowReliefValves, Valves And OutputData.ShowCheckValves, Valves And OutputData.ShowRegularValves, Valves And OutputData.ShowThreeWayValves, OutputData.HexDetail, OutputData.TankDetail}
+        Dim Values() As Double = Nothing
+
+        For Each j As Integer In ShownOutputObjs(JctOutputOrder, False).Skip(1)
+            Dim Kind As Integer = Array.IndexOf(Kinds, CType(JctObj(j).JctType, JunctionTypeEnum))
+            If Kind < 0 OrElse Ticked(Kind) = 0 Then Continue For
+            Dim Order() As OutputDisplayStruct = Nothing
+            Dim NumUsed As Integer
+            Dim Params() As COutputParam = Nothing
+            Select Case Kind
+                Case 0 : Order = OutputData.DisplayOrderPumpSum : NumUsed = OutputData.NumPumpSumParamsUsed : Params = PumpSumOutputParams
+                Case 6 : Order = OutputData.DisplayOrderHexSum : NumUsed = OutputData.NumHexSumParamsUsed : Params = HexSumOutputParams
+                Case 7 : Order = OutputData.DisplayOrderTankSum : NumUsed = OutputData.NumTankSumParamsUsed : Params = TankSumOutputParams
+                Case Else : Order = OutputData.DisplayOrderValveSum : NumUsed = OutputData.NumValveSumParamsUsed : Params = ValveSumOutputParams
+            End Select
+            Dim Texts As New List(Of String)
+            For c As Integer = 1 To If(Order Is Nothing, 0, Math.Min(NumUsed, Order.GetUpperBound(0)))
+                If Params(Order(c).ParamID).TextOnlyOutput Then Continue For
+                Dim Units As String = If(Order(c).OutputDisplayUnits = "None", "", Order(c).OutputDisplayUnits)
+                Select Case Kind
+                    Case 0 : GetPumpSumOutputVars(1, {0, j}, Values, Order(c).ParamID, Units, 0, True, True, OutputTimeStep)
+                    Case 6 : GetHexSumOutputVars(1, {0, j}, Values, Order(c).ParamID, Units, 0, True, OutputTimeStep)
+                    Case 7 : GetTankSumOutputVars(1, {0, j}, Values, Order(c).ParamID, Units, 0, True, OutputTimeStep)
+                    Case Else : GetValveSumOutputVars(1, {0, j}, Values, Order(c).ParamID, Units, 0, True, OutputTimeStep)
+                End Select
+                Texts.Add(Params(Order(c).ParamID).HeaderNoUnits & "= " & OutputNumberText(Values(1), Values(1), Values(1)) & If(Len(Units) > 0, " " & Units, ""))
+            Next c
+            List1.Items.Add(JunctionTypeText(JctObj(j).JctType) & " " & JctObj(j).NumberAndName(True, 1, False) & ": " & String.Join(", ", Texts))
+        Next j
+    End Sub
+
+    ''' <summary>
+    ''' A junction delta of the output control's Junction Deltas page: its parameter at the inlet
+    ''' (a positive junction number) or outlet (negative) of the upstream junction less the same at
+    ''' the downstream junction, in the delta's units, as "P Static In J1 - P Static Out J3= 0.9 psid".
+    ''' </summary>
+    Private Function JctDeltaText(ByVal Delta As JctDeltaType) As String
+        Dim Sides(1) As Double
+        Dim Names(1) As String
+        Dim Kind As ValueKindEnum
+        For s As Integer = 0 To 1
+            Dim Number As Integer = If(s = 0, Delta.UpJct, Delta.DownJct)
+            Dim j As Integer = JctIndexFromTag(Math.Abs(Number))
+            Dim ParamID As Integer = Delta.DeltaType
+            If Number < 0 Then ParamID = If(ParamID = JctOutputParameters.OUT_JCT_ELEV_IN, JctOutputParameters.OUT_JCT_ELEV_OUT, ParamID + 1)
+            If j < 1 OrElse j > JctResults.GetUpperBound(0) Then Return ""
+            Sides(s) = JctValue(j, ParamID, Kind)
+            If OutputTimeStep >= 0 Then Sides(s) = TransientStepValue(TransObjTypeEnum.TransObjTypeJct, j, ParamID, OutputTimeStep, Sides(s))
+            Names(s) = JctOutputParams(ParamID).HeaderNoUnits & " " & JctObj(j).NumberAndName(True, 1, False)
+        Next s
+        ' A difference of pressures or temperatures is a pressure or temperature difference.
+        If Kind = ValueKindEnum.kPressure Then Kind = ValueKindEnum.kPressureDiff
+        If Kind = ValueKindEnum.kTemperature Then Kind = ValueKindEnum.kTempDiff
+        Dim Value As Double = ConvertFromSolver(Sides(0) - Sides(1), Kind, Delta.JctDeltaUnits)
+        Return Names(0) & " - " & Names(1) & "= " & OutputNumberText(Value, Value, Value) & If(UnitsExist(Delta.JctDeltaUnits), " " & Delta.JctDeltaUnits, "")
+    End Function
+
+End Module
