@@ -60,6 +60,9 @@ Partial Friend Class OutputPreferenceForm
             ' stay read-only.
             .ColumnCollection(2).AllowEditing = True
         End With
+        ' No row of the type's list is chosen yet (the loads below choose the last), so an add to
+        ' an empty list goes to its first row.
+        WorkingShownParamRow = 0
 
         'Sort the treeview
         TVW_OutputTypeParameters.Sort()

@@ -94,6 +94,7 @@ Partial Friend Class OutputPreferenceForm
 		Call Load_Align_Box()
 		Call Load_NumDecPlace_Box()
 		Call Load_UnitStyle_Box()
+		If XTSEnabled Then Call LoadTimeFormats()
 
 		BTN_AppDefaults.Text = Trim(AppName) & " &Default"
 

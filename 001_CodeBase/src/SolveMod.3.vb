@@ -86,6 +86,15 @@ Partial Module SolveMod
                 ShowOnOwnPage(.TAB_JunctionOutput, .GRDLST_JunctionOutput(JctType), "TAB_Junctions" & JctType, JunctionTypeText(JctType))
                 .GRDLST_JunctionOutput(JctType).Parent.Tag = CStr(JctType)
             Next JctType
+            ' After a time simulation, its pipe and junction transient tables and the pipe max/min table.
+            If OutputTimeStep >= 0 Then
+                Call FillTransientTable(.GRD_TransientPipeOutput, True)
+                Call FillTransientTable(.GRD_JunctionTransient, False)
+                Call FillTransientMaxMinTable(.GRD_TransientPipeMaxMin)
+                ShowOnOwnPage(.TAB_PipeOutput, .GRD_TransientPipeOutput, "Pipe_Transient", "Transient")
+                ShowOnOwnPage(.TAB_PipeOutput, .GRD_TransientPipeMaxMin, "Pipe_Transient_MaxMin", "Transient Max/Min")
+                ShowOnOwnPage(.TAB_JunctionOutput, .GRD_JunctionTransient, "Junction_Transient", "Transient")
+            End If
             ' With automatic sizing in use, the pipes' design requirements (with a critical warning for
             ' each one violated, and a caution for each discrete size at the end of its range) and the
             ' sized pipes get pages of their own beside the pipe table.

@@ -3,7 +3,8 @@ Option Explicit On
 
 ''' <summary>
 ''' The output window's general list blocks that the output control's General page and Junction
-''' Deltas choose.
+''' Deltas choose, and the tables of a time simulation (pipe and junction transient, pipe
+''' transient max/min).
 ''' </summary>
 Partial Module SolveMod
 
@@ -136,6 +137,110 @@ Partial Module SolveMod
         If Kind = ValueKindEnum.kTemperature Then Kind = ValueKindEnum.kTempDiff
         Dim Value As Double = ConvertFromSolver(Sides(0) - Sides(1), Kind, Delta.JctDeltaUnits)
         Return Names(0) & " - " & Names(1) & "= " & OutputNumberText(Value, Value, Value) & If(UnitsExist(Delta.JctDeltaUnits), " " & Delta.JctDeltaUnits, "")
+    End Function
+
+    ''' <summary>
+    ''' The pipe (IsPipe) or junction transient table of a time simulation: the parameters chosen
+    ''' in the output control's Pipe or Junction Transient list (whose GridColumn is set to the
+    ''' column), and for each object shown a row at each written step (RowData its index), in
+    ''' blocks by object as the unit change rewrites them.
+    ''' </summary>
+    Private Sub FillTransientTable(ByVal Grid As RENVEVIAGrid, ByVal IsPipe As Boolean)
+        Dim Order() As OutputDisplayStruct = If(IsPipe, OutputData.DisplayOrderPipeTrans, OutputData.DisplayOrderJctTrans)
+        Dim Params() As COutputParam = If(IsPipe, PipeTransOutputParams, JctTransOutputParams)
+        Dim Objs() As Integer = If(IsPipe, ShownOutputObjs(PipeOutputOrder, True), ShownOutputObjs(JctOutputOrder, False))
+        Dim NumCols As Integer = If(Order Is Nothing, 0, Math.Min(If(IsPipe, OutputData.NumPipeTransParamsUsed, OutputData.NumJctTransParamsUsed), Order.GetUpperBound(0)))
+        Dim Steps() As Integer = TransientOutputSteps()
+        Dim Values() As Double = Nothing
+        Dim Texts() As String = Nothing
+
+        With Grid
+            .Rows = (Objs.GetUpperBound(0)) * Steps.Length + 1 : .Cols = NumCols + 1 : .FixedRows = 1 : .FixedCols = 1
+            .set_TextMatrix(0, 0, If(IsPipe, "Pipe", "Jct") & " (Time)")
+            For k As Integer = 1 To Objs.GetUpperBound(0)
+                For s As Integer = 0 To Steps.Length - 1
+                    .set_TextMatrix((k - 1) * Steps.Length + 1 + s, 0, ToSTR(If(IsPipe, PipeObj(Objs(k)).Number, JctObj(Objs(k)).Number)) & " (" & FORMOutput.CurrentTimeText(Steps(s), True) & ")")
+                    .set_RowData((k - 1) * Steps.Length + 1 + s, Objs(k))
+                Next s
+            Next k
+            For c As Integer = 1 To NumCols
+                Order(c).GridColumn = c
+                Dim Units As String = If(Order(c).OutputDisplayUnits = "None", "", Order(c).OutputDisplayUnits)
+                Dim Param As COutputParam = Params(Order(c).ParamID)
+                .set_TextMatrix(0, c, Param.HeaderNoUnits & If(Len(Units) > 0, vbCrLf & "(" & Units & ")", ""))
+                For s As Integer = 0 To Steps.Length - 1
+                    If Param.TextOnlyOutput Then
+                        If IsPipe Then GetPipeInputVars(Texts, Param.ID, 0, 0, Steps(s)) Else GetJctInputVars(Texts, Param.ID, -1, Steps(s))
+                    ElseIf IsPipe Then
+                        GetPipeOutputVars(Values, Param.ID, Units, 0, False, True, Steps(s), True, 3)
+                    Else
+                        GetJctOutputVars(Values, Param.ID, Units, 0, True, Steps(s), True, 3)
+                    End If
+                    Dim Low, High As Double
+                    If Not Param.TextOnlyOutput And Objs.Length > 1 Then Find_MaxMin_AbsoluteValues_In_Array(Objs.Select(Function(i) Values(i)).ToArray(), Objs.GetUpperBound(0), High, Low)
+                    For k As Integer = 1 To Objs.GetUpperBound(0)
+                        .set_TextMatrix((k - 1) * Steps.Length + 1 + s, c, If(Param.TextOnlyOutput, Texts(Objs(k)), OutputNumberText(Values(Objs(k)), Low, High)))
+                    Next k
+                Next s
+            Next c
+        End With
+    End Sub
+
+    ''' <summary>
+    ''' The pipe transient max/min table of a time simulation: for each pipe shown (RowData its
+    ''' index) and each parameter of the Pipe Transient list six columns, the largest value over the
+    ''' written steps, its time and the pipe end the parameter is taken at, then the same for the
+    ''' smallest.
+    ''' </summary>
+    Private Sub FillTransientMaxMinTable(ByVal Grid As RENVEVIAGrid)
+        Dim Order() As OutputDisplayStruct = OutputData.DisplayOrderPipeTrans
+        Dim Objs() As Integer = ShownOutputObjs(PipeOutputOrder, True)
+        Dim NumParams As Integer = If(Order Is Nothing, 0, Math.Min(OutputData.NumPipeTransParamsUsed, Order.GetUpperBound(0)))
+        Dim Steps() As Integer = TransientOutputSteps()
+        Dim Values() As Double = Nothing
+
+        With Grid
+            .Rows = Objs.GetUpperBound(0) + 1 : .Cols = 6 * NumParams + 1 : .FixedRows = 1 : .FixedCols = 1
+            .set_TextMatrix(0, 0, "Pipe")
+            For k As Integer = 1 To Objs.GetUpperBound(0)
+                .set_TextMatrix(k, 0, ToSTR(PipeObj(Objs(k)).Number))
+                .set_RowData(k, Objs(k))
+            Next k
+            For c As Integer = 1 To NumParams
+                Dim Units As String = If(Order(c).OutputDisplayUnits = "None", "", Order(c).OutputDisplayUnits)
+                Dim Param As COutputParam = PipeTransOutputParams(Order(c).ParamID)
+                If Param.TextOnlyOutput Then Continue For
+                Dim Station As String = If(Param.OutputCtrlName.EndsWith("Inlet"), "Inlet", If(Param.OutputCtrlName.EndsWith("Outlet"), "Outlet", ""))
+                Dim Series(Objs.GetUpperBound(0), Steps.Length - 1) As Double
+                For s As Integer = 0 To Steps.Length - 1
+                    GetPipeOutputVars(Values, Param.ID, Units, 0, False, True, Steps(s), True, 3)
+                    For k As Integer = 1 To Objs.GetUpperBound(0)
+                        Series(k, s) = Values(Objs(k))
+                    Next k
+                Next s
+                For Each MaxMin As Integer In {0, 1}
+                    Dim Col As Integer = 6 * (c - 1) + 1 + 3 * MaxMin
+                    .set_TextMatrix(0, Col, If(MaxMin = 0, "Max ", "Min ") & Param.HeaderNoUnits & If(Len(Units) > 0, vbCrLf & "(" & Units & ")", ""))
+                    .set_TextMatrix(0, Col + 1, "Time")
+                    .set_TextMatrix(0, Col + 2, "Station")
+                    For k As Integer = 1 To Objs.GetUpperBound(0)
+                        Dim Best As Integer = 0
+                        For s As Integer = 1 To Steps.Length - 1
+                            If (MaxMin = 0 And Series(k, s) > Series(k, Best)) Or (MaxMin = 1 And Series(k, s) < Series(k, Best)) Then Best = s
+                        Next s
+                        .set_TextMatrix(k, Col, OutputNumberText(Series(k, Best), Series(k, Best), Series(k, Best)))
+                        .set_TextMatrix(k, Col + 1, FORMOutput.CurrentTimeText(Steps(Best), True))
+                        .set_TextMatrix(k, Col + 2, Station)
+                    Next k
+                Next MaxMin
+            Next c
+        End With
+    End Sub
+
+    ''' <summary>The time steps written to the transient output file: every Frequency-th from 0.</summary>
+    Private Function TransientOutputSteps() As Integer()
+        Dim Frequency As Integer = Math.Max(TransientControl.Frequency, 1)
+        Return Enumerable.Range(0, TransientControl.TotalTimeSteps \ Frequency + 1).Select(Function(i) i * Frequency).ToArray()
     End Function
 
 End Module

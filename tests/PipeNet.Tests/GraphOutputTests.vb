@@ -506,4 +506,67 @@ Public Class GraphOutputTests
         Assert.InRange(CDbl(Flow), 0.011886 * 0.99, 0.011886 * 1.01)
     End Sub
 
+    ' Picks the parameters Names of output type tab TabName (ot2 pipes, ot1 junctions, ot31 pipe
+    ' transient) in the output control and adds them to the shown list.
+    Private Shared Sub AddOutputParams(ByVal frm As OutputPreferenceForm, ByVal TabName As String, ByVal ParamArray Names() As String)
+        frm.TBS_OutputType.SelectedTab = frm.TBS_OutputType.TabPages(TabName)
+        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm.TBS_OutputType, {EventArgs.Empty})
+        For Each Name As String In Names
+            frm.LST_OutputTypeParameters.AFTListSetSelectedItem(Name, True)
+        Next
+        frm.BTN_AddOutputParam.PerformClick()
+    End Sub
+
+    ' A time simulation of the two-pressure model (pipe 0.01 ft across, J1 falling from 20 psia at
+    ' 0 s to 16 psia at 1 s, steps of 0.5 s), then Velocity Inlet added to the Pipe Transient list.
+    ' Hand (steady laminar isothermal flow at each step, TransientTests): mdot = gc pi D^4 (P1^2 -
+    ' P2^2) / (256 mu R T L) = 4.3893E-5, 2.5755E-5 and 9.5252E-6 lbm/s; V = mdot R T / (P1 A), A =
+    ' 7.854E-5 ft2: 5.4631, 3.5616 and 1.4819 ft/s at 0, 0.5 and 1 s.
+    <Fact>
+    Public Sub TimeSimulationShowsThePipeTransientAndMaxMinTables()
+        BuildTwoPressureModel(20, 68, 1000, 0.01)
+        With JctObj(JctIndexFromTag(1)).JPresKnown
+            .ClearAllTransientData(0)
+            .TransientData(0).AddXYData(0, 20, 1, 0, False)
+            .TransientData(0).AddXYData(1, 16, 1, 0, False)
+            .TransientData(0).YUnits(1) = "psia"
+        End With
+        XTSEnabled = True
+        Try
+            ' Analysis, Time Simulation: its Transient Control window from 0 to 1 s by 0.5 s.
+            Dialogs.Answer(Of TransientControlForm)(Sub(f)
+                                                       f.TXT_StopTime.Text = "1"
+                                                       f.TXT_TimeStep.Text = "0.5"
+                                                       f.BTN_OK.PerformClick()
+                                                   End Sub)
+            FORMMDI.MNU_AnalysisTime()
+            FORMMDI.MNU_AnalysisRun()
+            Dialogs.Answer(Of OutputPreferenceForm)(Sub(frm)
+                                                        AddOutputParams(frm, "ot31", "Velocity Inlet")
+                                                        frm.BTN_OK.PerformClick()
+                                                    End Sub)
+            FORMMDI.MNU_AnalysisOutput()
+        Finally
+            XTSEnabled = False
+            TransOutFile.CloseFile(False)
+        End Try
+        Assert.Empty(Dialogs.Messages)
+        Assert.Equal("Time: 1 seconds", FORMOutput.LBL_TimeStep.Text)
+        Dim Hand() As Double = {5.4631, 3.5616, 1.4819}
+        With FORMOutput.GRD_TransientPipeOutput
+            Assert.Equal("Vel. In" & vbCrLf & "(feet/sec)", .TextMatrix(0, 1))
+            Assert.Equal(4, .Rows)
+            For r As Integer = 1 To 3
+                Assert.InRange(CDbl(.TextMatrix(r, 1)), Hand(r - 1) * 0.99, Hand(r - 1) * 1.01)
+            Next
+        End With
+        With FORMOutput.GRD_TransientPipeMaxMin
+            Assert.InRange(CDbl(.TextMatrix(1, 1)), Hand(0) * 0.99, Hand(0) * 1.01)
+            Assert.Equal("0 seconds", .TextMatrix(1, 2))
+            Assert.InRange(CDbl(.TextMatrix(1, 4)), Hand(2) * 0.99, Hand(2) * 1.01)
+            Assert.Equal("1 seconds", .TextMatrix(1, 5))
+        End With
+        Assert.Equal(7, FORMOutput.GRD_JunctionTransient.Rows)
+    End Sub
+
 End Class
