@@ -24,6 +24,7 @@ Partial Module SolveMod
         kPressureGradient
         kHeatRate
         kFraction
+        kSpecificVolume
     End Enum
 
     ''' <summary>
@@ -65,6 +66,8 @@ Partial Module SolveMod
                 F = Convert_To_Btu_p_s(Units)
             Case ValueKindEnum.kFraction
                 F = Convert_To_Decimal(Units)
+            Case ValueKindEnum.kSpecificVolume
+                F = Convert_To_ft3_lbm(Units)
             Case Else
                 Return Value
         End Select
@@ -156,6 +159,14 @@ Partial Module SolveMod
                 Case PipeOutputParameters.OUT_PIPE_PAMBIENT_IN : Kind = ValueKindEnum.kPressure : Return GetPAmbientAt(PressureAmbientLocationEnum.UseElevation, 0, 0, CSng(z1), 0)
                 Case PipeOutputParameters.OUT_PIPE_PAMBIENT_OUT : Kind = ValueKindEnum.kPressure : Return GetPAmbientAt(PressureAmbientLocationEnum.UseElevation, 0, 0, CSng(z2), 0)
                 Case PipeOutputParameters.OUT_PIPE_SOLUTION_STATUS, PipeOutputParameters.OUT_PIPE_SPECIAL_COND : Return PipeObj(p).SpecialConditionSolver
+                Case PipeOutputParameters.OUT_PIPE_SV_IN : Kind = ValueKindEnum.kSpecificVolume : Return SafeDiv(1, .Rho1)
+                Case PipeOutputParameters.OUT_PIPE_SV_OUT : Kind = ValueKindEnum.kSpecificVolume : Return SafeDiv(1, .Rho2)
+                Case PipeOutputParameters.OUT_PIPE_SV_AVG : Kind = ValueKindEnum.kSpecificVolume : Return (SafeDiv(1, .Rho1) + SafeDiv(1, .Rho2)) / 2
+                'flow energy: the mass flow times the stagnation enthalpy
+                Case PipeOutputParameters.OUT_PIPE_E_IN : Kind = ValueKindEnum.kHeatRate : Return .Mdot * Cp * .TStag1
+                Case PipeOutputParameters.OUT_PIPE_E_OUT : Kind = ValueKindEnum.kHeatRate : Return .Mdot * Cp * .TStag2
+                Case PipeOutputParameters.OUT_PIPE_DT : Kind = ValueKindEnum.kTempDiff : Return .TStatic1 - .TStatic2
+                Case PipeOutputParameters.OUT_PIPE_DSGNFCT : Return PipeObj(p).DesignFactor(diaChangeEnum.diaSolver)
                 Case Else
                     Return 0
             End Select
@@ -208,10 +219,39 @@ Partial Module SolveMod
                 Case JctOutputParameters.OUT_JCT_SOLUTION_STATUS, JctOutputParameters.OUT_JCT_SPECIAL_COND : Return JctObj(j).SpecialConditionSolver
                 'a control valve: 0 controlling, 1 failed on its inlet side, 2 on its outlet side (ControlValveFlow)
                 Case JctOutputParameters.OUT_JCT_STATE : If JctObj(j).JctType = JunctionTypeEnum.CONTROL_VALVE Then Return JctObj(j).JControlValve.SolverFailureState Else Return 0
+                'the static state where the flow through an orifice or spray is narrowest (RestrictionArea)
+                Case JctOutputParameters.OUT_JCT_P_REST To JctOutputParameters.OUT_JCT_MACH_REST
+                    Dim P, T, Rho, V, Mach, Sonic As Double
+                    If RestrictionArea(j) <= 0 Then Return 0
+                    Call StaticState(.MdotThru, RestrictionArea(j), .PStagIn, .TStagIn, P, T, Rho, V, Mach, Sonic)
+                    Kind = CType(Choose(ParamID - JctOutputParameters.OUT_JCT_P_REST + 1, ValueKindEnum.kPressure, ValueKindEnum.kTemperature, ValueKindEnum.kEnthalpy, ValueKindEnum.kDensity, ValueKindEnum.kVelocity, ValueKindEnum.kNone), ValueKindEnum)
+                    Return CDbl(Choose(ParamID - JctOutputParameters.OUT_JCT_P_REST + 1, P, T, Cp * T, Rho, V, Mach))
+                'the length of the junction's first pipe that loses as much: K D / f
+                Case JctOutputParameters.OUT_JCT_EQIV_LEN
+                    Dim p As Integer = JctObj(j).PipeIndex(1)
+                    Kind = ValueKindEnum.kLength
+                    If p > 0 And p <= PipeResults.GetUpperBound(0) Then Return SafeDiv(.K * PipeObj(p).IDFeet(diaChangeEnum.diaSolver), PipeResults(p).Ff)
+                    Return 0
                 Case Else
                     Return 0
             End Select
         End With
+    End Function
+
+    ''' <summary>
+    ''' Area (ft2) where the flow through junction j is narrowest: an orifice's flow area (its CdA
+    ''' when its loss is a Cd), a spray's CdA of all its holes; 0 for other junctions.
+    ''' </summary>
+    Private Function RestrictionArea(ByVal j As Integer) As Double
+        With JctObj(j)
+            Select Case .JctType
+                Case JunctionTypeEnum.ORIFICE
+                    Return FlowAreaSqFt(.JOrifice.FlowAreaSolver, .JOrifice.FlowAreaUnits, .JOrifice.FlowAreaType) * If(.JOrifice.LossType = 0, .JOrifice.LossValue(diaChangeEnum.diaSolver), 1)
+                Case JunctionTypeEnum.SPRAY
+                    Return .JSpray.CdASolver * If(.JSpray.SprayType = 1, .JSpray.SpargerHolesSolver, 1)
+            End Select
+        End With
+        Return 0
     End Function
 
     Private Function SafeDiv(ByVal A As Double, ByVal B As Double) As Double
@@ -272,8 +312,8 @@ Partial Module SolveMod
     End Sub
 
     ''' <summary>
-    ''' Input data of every junction as text (Values(JctIndex)): its type name, name or number
-    ''' by ParamID; anything else gives the junction's number and name.
+    ''' Input data of every junction as text (Values(JctIndex)): its type name, name, connected
+    ''' pipes or open/closed state by ParamID; anything else gives the junction's number and name.
     ''' </summary>
     Public Sub GetJctInputVars(ByRef Values() As String, ByVal ParamID As Integer, Optional ByVal Index As Integer = -1, Optional ByVal TimeStep As Integer = -1)
         Dim j As Integer
@@ -285,7 +325,12 @@ Partial Module SolveMod
                 Case JctOutputParameters.OUT_JCT_NAME
                     Values(j) = JctObj(j).Name
                 Case JctOutputParameters.OUT_JCT_TYPE
-                    Values(j) = ToSTR(JctObj(j).JctType)
+                    Values(j) = JunctionTypeText(JctObj(j).JctType)
+                Case JctOutputParameters.OUT_JCT_PIPE
+                    Values(j) = String.Join(", ", Enumerable.Range(1, JctObj(j).NumberOfPipes).Select(Function(k) Math.Abs(JctObj(j).PipeNumber(k))).OrderBy(Function(n) n))
+                Case JctOutputParameters.OUT_JCT_STATUS
+                    'closed by its special condition, or a check, relief or control valve closed in the solution
+                    Values(j) = If(JctObj(j).SpecialConditionSolver > 0 OrElse ({JunctionTypeEnum.CHECK_VALVE, JunctionTypeEnum.RELIEF_VALVE, JunctionTypeEnum.CONTROL_VALVE}.Contains(CType(JctObj(j).JctType, JunctionTypeEnum)) AndAlso Not ValveOpen(j)), "Closed", "Open")
                 Case Else
                     Values(j) = JctObj(j).NumberAndName(True, 1, False)
             End Select

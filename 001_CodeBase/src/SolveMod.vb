@@ -2167,6 +2167,7 @@ Module SolveMod
                     If PipeObj(pp).UpstreamJctIndex = j Then m = -m 'flow out of the junction counts negative
                     If m > 0 Then
                         MIn += m
+                        If NodeFixed(n) Then .TStagIn = If(PipeObj(pp).DownstreamJctIndex = j, PipeResults(pp).TStag2, PipeResults(pp).TStag1) 'a boundary node: the gas arriving from the pipe
                         'static state at the end of the pipe entering the junction
                         If PipeObj(pp).DownstreamJctIndex = j Then
                             .PStaticIn = PipeResults(pp).PStatic2

@@ -569,4 +569,68 @@ Public Class GraphOutputTests
         Assert.Equal(7, FORMOutput.GRD_JunctionTransient.Rows)
     End Sub
 
+    ' J1 (20 psia, 68 deg. F) - pipe 1 - orifice J2 (its window: K 5, flow area 0.0039270 ft2, half
+    ' the pipe's) - pipe 2 - J3 (14.7 psia, 100 deg. F); pipes of 50 ft and 0.1 ft (A 0.0078540 ft2),
+    ' air. Hand (isothermal pipes, Colebrook, mu 1.2185E-5 lbm/ft-s, R 53.353, k 1.4, the orifice's
+    ' dP = K (mdot/A)^2 / (2 rho1 gc), bisection on its inlet pressure): 0.10843 lbm/s, the orifice
+    ' at 18.108 psia, pipe 1 f 0.01753. Isentropic static states, mdot = A P0 (k gc/(R T0))^0.5 M
+    ' (1 + 0.2 M^2)^-3: pipe 1's inlet M 0.12090, 66.462 deg. F, 19.797 psia, v = R T/P = 9.8469
+    ' ft3/lbm, its outlet 525.788 R, so dT static 0.3443 deg. F; flow energy mdot cp T0 = 0.10843 x
+    ' 0.23997 x 527.67 = 13.730 Btu/s; the orifice's flow area M 0.27712, V 309.69 ft/s; its
+    ' equivalent length K D / f = 5 x 0.1 / 0.01753 = 28.52 ft. Adiabatic pipes: the gas reaches J3
+    ' at 68 deg. F.
+    <Fact>
+    Public Sub JunctionTextAndComputedColumnsOfThePipeAndJunctionTables()
+        Dim Api As New AFTAPI.AFTAPIService
+        For Tag As Integer = 1 To 3
+            Assert.Equal("", Api.AFTAPIAddJctByCoords(If(Tag = 2, JunctionTypeEnum.ORIFICE, JunctionTypeEnum.PRESSURE_KNOWN), Tag, 200 * Tag, 100))
+            If Tag > 1 Then Assert.Equal("", Api.AFTAPIAddPipe(Tag - 1, Tag - 1, Tag))
+        Next
+        AutoConnectAll(False)
+        For Each Tag As Integer In {1, 3}
+            With JctObj(JctIndexFromTag(Tag))
+                .JPresKnown.Pressure = If(Tag = 1, 20.0!, 14.7!) : .JPresKnown.PressureUnits = "psia"
+                .JPresKnown.Temperature = If(Tag = 1, 68.0!, 100.0!) : .JPresKnown.TemperatureUnits = "deg. F"
+                .IsJctDefined(False, False)
+            End With
+        Next
+        For p As Integer = 1 To 2
+            PipeObj(p).LengthUnits = "feet" : PipeObj(p).AddLengthSegment(50) : PipeObj(p).IDUnits = "feet" : PipeObj(p).ID = 0.1 : PipeObj(p).IsPipeDefined(True)
+        Next
+        ReDim SystemData.ProjectFluid(1)
+        SystemData.ProjectFluid(1) = New CFluid With {.FluidName = "air"}
+        SystemData.NumberOfProjectFluids = 1
+        Dialogs.Answer(Of OrificeForm)(Sub(f)
+                                           f.OPT_OrificeType_User.Checked = True
+                                           f.OPT_Loss_KConstant.Checked = True
+                                           f.TXT_Loss.Text = "5"
+                                           f.OPT_FlowAreaType_Area.Checked = True
+                                           f.TXT_FlowArea.Text = "0.00392699"
+                                           f.CMB_FlowAreaUnits.Text = "feet2"
+                                           f.BTN_OK.PerformClick()
+                                       End Sub)
+        FORMWorkspace.WorkspaceJctIndex = JctIndexFromTag(2)
+        OpenSpecWindow()
+        FORMMDI.MNU_AnalysisRun()
+        Dialogs.Answer(Of OutputPreferenceForm)(Sub(frm)
+                                                    AddOutputParams(frm, "ot2", "Specific Volume Inlet", "Flow Energy Inlet", "Temperature Loss Static")
+                                                    AddOutputParams(frm, "ot1", "Type of Junction", "Pipes Connected", "Status of Junction", "Velocity At Restriction", "Mach Number At Restriction", "Equivalent Length")
+                                                    frm.BTN_OK.PerformClick()
+                                                End Sub)
+        FORMMDI.MNU_AnalysisOutput()
+        Assert.Empty(Dialogs.Messages)
+        Dim Cell = Function(Grid As RENVEVIAGrid, Row As Integer, Header As String) Grid.TextMatrix(Row, ColumnOf(Grid, Header))
+        Assert.InRange(CDbl(Cell(FORMOutput.GRD_PipeOutput, 1, "Spec. Vol. In")), 9.8469 * 0.998, 9.8469 * 1.002)
+        Assert.InRange(CDbl(Cell(FORMOutput.GRD_PipeOutput, 1, "Energy In")), 13.73 * 0.998, 13.73 * 1.002)
+        Assert.InRange(CDbl(Cell(FORMOutput.GRD_PipeOutput, 1, "dT Static")), 0.3443 - 0.002, 0.3443 + 0.002)
+        Dim Jcts As RENVEVIAGrid = FORMOutput.GRDLST_JunctionOutput(0)
+        Assert.Equal("Orifice", Cell(Jcts, 2, "Junction Type"))
+        Assert.Equal("1, 2", Cell(Jcts, 2, "Pipes"))
+        Assert.Equal("Open", Cell(Jcts, 2, "Status"))
+        Assert.InRange(CDbl(Cell(Jcts, 2, "Velocity Restriction")), 309.69 * 0.995, 309.69 * 1.005)
+        Assert.InRange(CDbl(Cell(Jcts, 2, "Mach Number Restriction")), 0.27712 - 0.002, 0.27712 + 0.002)
+        Assert.InRange(CDbl(Cell(Jcts, 2, "Equivalent Length")), 28.52 * 0.995, 28.52 * 1.005)
+        Assert.InRange(CDbl(Cell(Jcts, 3, "T Stag. Inlet")), 68 - 0.05, 68 + 0.05)
+    End Sub
+
 End Class
