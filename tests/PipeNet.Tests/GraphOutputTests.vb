@@ -460,4 +460,177 @@ Public Class GraphOutputTests
         Wb.Close(False)
     End Sub
 
+    ' Edit, Transfer Results to Initial after the branch model's run (RunBranchModel). Hand, more
+    ' closely (isothermal flow, Colebrook, mu 1.2185E-5 lbm/ft-s, the three pipes solved together
+    ' by bisection on the branch pressure): the branch at 15.0926 psia, pipe 1 0.011886 lbm/s (Re
+    ' 12420, f 0.02918), pipe 3 0.008792 lbm/s (2 %, as pipe 2 flows at Re 3390, where the
+    ' hand takes Colebrook); the branch window shows its initial pressure.
+    <Fact>
+    Public Sub TransferResultsToInitialSetsEachPipesFlowAndJunctionsPressure()
+        RunBranchModel()
+        FORMMDI.MNU_EditTransfer()
+        Assert.InRange(PipeObj(PipeIndexFromTag(1)).InitialFlow, 0.011886 * 0.98, 0.011886 * 1.02)
+        Assert.InRange(PipeObj(PipeIndexFromTag(3)).InitialFlow, 0.008792 * 0.98, 0.008792 * 1.02)
+        Dim Shown As String = Nothing
+        Dialogs.Answer(Of BranchForm)(Sub(f)
+                                          Shown = f.TXT_InitialPressure.Text & " " & f.CMB_InitialPressureUnits.Text
+                                          f.BTN_Cancel.PerformClick()
+                                      End Sub)
+        FORMWorkspace.WorkspaceJctIndex = JctIndexFromTag(2)
+        OpenSpecWindow()
+        Assert.EndsWith(" psia", Shown)
+        Assert.InRange(CDbl(Shown.Split(" "c)(0)), 15.0926 - 0.01, 15.0926 + 0.01)
+    End Sub
+
+    ' The output control's Show Pipes/Jcts lists without pipe 2 and junction 3, a typed title and
+    ' Use Exponent: the tables show pipes 1 and 3 and junctions 1, 2 and 4, the general list the
+    ' title, and pipe 1's mass flow as d.dddE-02 lbm/s, within 1 % of the hand 0.011886 above.
+    <Fact>
+    Public Sub OutputControlShowsTheTickedObjectsTheTitleAndExponents()
+        RunBranchModel()
+        Dialogs.Answer(Of OutputPreferenceForm)(Sub(frm)
+                                                    frm.LST_ShowPipes.AFTListSetCheckedItem(PipeIndexFromTag(2), False)
+                                                    frm.LST_ShowJcts.AFTListSetCheckedItem(JctIndexFromTag(3), False)
+                                                    frm.TXT_Title.Text = "Branch study"
+                                                    frm.CHK_UseExponent.Checked = True
+                                                    frm.BTN_OK.PerformClick()
+                                                End Sub)
+        FORMMDI.MNU_AnalysisOutput()
+        Assert.Empty(Dialogs.Messages)
+        Dim Numbers = Function(Grid As RENVEVIAGrid) String.Join(",", Enumerable.Range(1, Grid.Rows - 1).Select(Function(r) Grid.TextMatrix(r, 0)))
+        Assert.Equal("1,3", Numbers(FORMOutput.GRD_PipeOutput))
+        Assert.Equal("1,2,4", Numbers(FORMOutput.GRDLST_JunctionOutput(0)))
+        Assert.Contains("Title: Branch study", FORMOutput.LST_GeneralOutput.Items.Cast(Of Object).Select(Function(i) i.ToString()))
+        Dim Flow As String = FORMOutput.GRD_PipeOutput.TextMatrix(1, ColumnOf(FORMOutput.GRD_PipeOutput, "Mass Flow Rate"))
+        Assert.Matches("^\d\.\d{3}E-02$", Flow)
+        Assert.InRange(CDbl(Flow), 0.011886 * 0.99, 0.011886 * 1.01)
+    End Sub
+
+    ' Picks the parameters Names of output type tab TabName (ot2 pipes, ot1 junctions, ot31 pipe
+    ' transient) in the output control and adds them to the shown list.
+    Private Shared Sub AddOutputParams(ByVal frm As OutputPreferenceForm, ByVal TabName As String, ByVal ParamArray Names() As String)
+        frm.TBS_OutputType.SelectedTab = frm.TBS_OutputType.TabPages(TabName)
+        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm.TBS_OutputType, {EventArgs.Empty})
+        For Each Name As String In Names
+            frm.LST_OutputTypeParameters.AFTListSetSelectedItem(Name, True)
+        Next
+        frm.BTN_AddOutputParam.PerformClick()
+    End Sub
+
+    ' A time simulation of the two-pressure model (pipe 0.01 ft across, J1 falling from 20 psia at
+    ' 0 s to 16 psia at 1 s, steps of 0.5 s), then Velocity Inlet added to the Pipe Transient list.
+    ' Hand (steady laminar isothermal flow at each step, TransientTests): mdot = gc pi D^4 (P1^2 -
+    ' P2^2) / (256 mu R T L) = 4.3893E-5, 2.5755E-5 and 9.5252E-6 lbm/s; V = mdot R T / (P1 A), A =
+    ' 7.854E-5 ft2: 5.4631, 3.5616 and 1.4819 ft/s at 0, 0.5 and 1 s.
+    <Fact>
+    Public Sub TimeSimulationShowsThePipeTransientAndMaxMinTables()
+        BuildTwoPressureModel(20, 68, 1000, 0.01)
+        With JctObj(JctIndexFromTag(1)).JPresKnown
+            .ClearAllTransientData(0)
+            .TransientData(0).AddXYData(0, 20, 1, 0, False)
+            .TransientData(0).AddXYData(1, 16, 1, 0, False)
+            .TransientData(0).YUnits(1) = "psia"
+        End With
+        XTSEnabled = True
+        Try
+            ' Analysis, Time Simulation: its Transient Control window from 0 to 1 s by 0.5 s.
+            Dialogs.Answer(Of TransientControlForm)(Sub(f)
+                                                       f.TXT_StopTime.Text = "1"
+                                                       f.TXT_TimeStep.Text = "0.5"
+                                                       f.BTN_OK.PerformClick()
+                                                   End Sub)
+            FORMMDI.MNU_AnalysisTime()
+            FORMMDI.MNU_AnalysisRun()
+            Dialogs.Answer(Of OutputPreferenceForm)(Sub(frm)
+                                                        AddOutputParams(frm, "ot31", "Velocity Inlet")
+                                                        frm.BTN_OK.PerformClick()
+                                                    End Sub)
+            FORMMDI.MNU_AnalysisOutput()
+        Finally
+            XTSEnabled = False
+            TransOutFile.CloseFile(False)
+        End Try
+        Assert.Empty(Dialogs.Messages)
+        Assert.Equal("Time: 1 seconds", FORMOutput.LBL_TimeStep.Text)
+        Dim Hand() As Double = {5.4631, 3.5616, 1.4819}
+        With FORMOutput.GRD_TransientPipeOutput
+            Assert.Equal("Vel. In" & vbCrLf & "(feet/sec)", .TextMatrix(0, 1))
+            Assert.Equal(4, .Rows)
+            For r As Integer = 1 To 3
+                Assert.InRange(CDbl(.TextMatrix(r, 1)), Hand(r - 1) * 0.99, Hand(r - 1) * 1.01)
+            Next
+        End With
+        With FORMOutput.GRD_TransientPipeMaxMin
+            Assert.InRange(CDbl(.TextMatrix(1, 1)), Hand(0) * 0.99, Hand(0) * 1.01)
+            Assert.Equal("0 seconds", .TextMatrix(1, 2))
+            Assert.InRange(CDbl(.TextMatrix(1, 4)), Hand(2) * 0.99, Hand(2) * 1.01)
+            Assert.Equal("1 seconds", .TextMatrix(1, 5))
+        End With
+        Assert.Equal(7, FORMOutput.GRD_JunctionTransient.Rows)
+    End Sub
+
+    ' J1 (20 psia, 68 deg. F) - pipe 1 - orifice J2 (its window: K 5, flow area 0.0039270 ft2, half
+    ' the pipe's) - pipe 2 - J3 (14.7 psia, 100 deg. F); pipes of 50 ft and 0.1 ft (A 0.0078540 ft2),
+    ' air. Hand (isothermal pipes, Colebrook, mu 1.2185E-5 lbm/ft-s, R 53.353, k 1.4, the orifice's
+    ' dP = K (mdot/A)^2 / (2 rho1 gc), bisection on its inlet pressure): 0.10843 lbm/s, the orifice
+    ' at 18.108 psia, pipe 1 f 0.01753. Isentropic static states, mdot = A P0 (k gc/(R T0))^0.5 M
+    ' (1 + 0.2 M^2)^-3: pipe 1's inlet M 0.12090, 66.462 deg. F, 19.797 psia, v = R T/P = 9.8469
+    ' ft3/lbm, its outlet 525.788 R, so dT static 0.3443 deg. F; flow energy mdot cp T0 = 0.10843 x
+    ' 0.23997 x 527.67 = 13.730 Btu/s; the orifice's flow area M 0.27712, V 309.69 ft/s; its
+    ' equivalent length K D / f = 5 x 0.1 / 0.01753 = 28.52 ft. Adiabatic pipes: the gas reaches J3
+    ' at 68 deg. F.
+    <Fact>
+    Public Sub JunctionTextAndComputedColumnsOfThePipeAndJunctionTables()
+        Dim Api As New AFTAPI.AFTAPIService
+        For Tag As Integer = 1 To 3
+            Assert.Equal("", Api.AFTAPIAddJctByCoords(If(Tag = 2, JunctionTypeEnum.ORIFICE, JunctionTypeEnum.PRESSURE_KNOWN), Tag, 200 * Tag, 100))
+            If Tag > 1 Then Assert.Equal("", Api.AFTAPIAddPipe(Tag - 1, Tag - 1, Tag))
+        Next
+        AutoConnectAll(False)
+        For Each Tag As Integer In {1, 3}
+            With JctObj(JctIndexFromTag(Tag))
+                .JPresKnown.Pressure = If(Tag = 1, 20.0!, 14.7!) : .JPresKnown.PressureUnits = "psia"
+                .JPresKnown.Temperature = If(Tag = 1, 68.0!, 100.0!) : .JPresKnown.TemperatureUnits = "deg. F"
+                .IsJctDefined(False, False)
+            End With
+        Next
+        For p As Integer = 1 To 2
+            PipeObj(p).LengthUnits = "feet" : PipeObj(p).AddLengthSegment(50) : PipeObj(p).IDUnits = "feet" : PipeObj(p).ID = 0.1 : PipeObj(p).IsPipeDefined(True)
+        Next
+        ReDim SystemData.ProjectFluid(1)
+        SystemData.ProjectFluid(1) = New CFluid With {.FluidName = "air"}
+        SystemData.NumberOfProjectFluids = 1
+        Dialogs.Answer(Of OrificeForm)(Sub(f)
+                                           f.OPT_OrificeType_User.Checked = True
+                                           f.OPT_Loss_KConstant.Checked = True
+                                           f.TXT_Loss.Text = "5"
+                                           f.OPT_FlowAreaType_Area.Checked = True
+                                           f.TXT_FlowArea.Text = "0.00392699"
+                                           f.CMB_FlowAreaUnits.Text = "feet2"
+                                           f.BTN_OK.PerformClick()
+                                       End Sub)
+        FORMWorkspace.WorkspaceJctIndex = JctIndexFromTag(2)
+        OpenSpecWindow()
+        FORMMDI.MNU_AnalysisRun()
+        Dialogs.Answer(Of OutputPreferenceForm)(Sub(frm)
+                                                    AddOutputParams(frm, "ot2", "Specific Volume Inlet", "Flow Energy Inlet", "Temperature Loss Static")
+                                                    AddOutputParams(frm, "ot1", "Type of Junction", "Pipes Connected", "Status of Junction", "Velocity At Restriction", "Mach Number At Restriction", "Equivalent Length")
+                                                    frm.BTN_OK.PerformClick()
+                                                End Sub)
+        FORMMDI.MNU_AnalysisOutput()
+        Assert.Empty(Dialogs.Messages)
+        Dim Cell = Function(Grid As RENVEVIAGrid, Row As Integer, Header As String) Grid.TextMatrix(Row, ColumnOf(Grid, Header))
+        Assert.InRange(CDbl(Cell(FORMOutput.GRD_PipeOutput, 1, "Spec. Vol. In")), 9.8469 * 0.998, 9.8469 * 1.002)
+        Assert.InRange(CDbl(Cell(FORMOutput.GRD_PipeOutput, 1, "Energy In")), 13.73 * 0.998, 13.73 * 1.002)
+        Assert.InRange(CDbl(Cell(FORMOutput.GRD_PipeOutput, 1, "dT Static")), 0.3443 - 0.002, 0.3443 + 0.002)
+        Dim Jcts As RENVEVIAGrid = FORMOutput.GRDLST_JunctionOutput(0)
+        Assert.Equal("Orifice", Cell(Jcts, 2, "Junction Type"))
+        Assert.Equal("1, 2", Cell(Jcts, 2, "Pipes"))
+        Assert.Equal("Open", Cell(Jcts, 2, "Status"))
+        Assert.InRange(CDbl(Cell(Jcts, 2, "Velocity Restriction")), 309.69 * 0.995, 309.69 * 1.005)
+        Assert.InRange(CDbl(Cell(Jcts, 2, "Mach Number Restriction")), 0.27712 - 0.002, 0.27712 + 0.002)
+        Assert.InRange(CDbl(Cell(Jcts, 2, "Equivalent Length")), 28.52 * 0.995, 28.52 * 1.005)
+        Assert.InRange(CDbl(Cell(Jcts, 3, "T Stag. Inlet")), 68 - 0.05, 68 + 0.05)
+    End Sub
+
 End Class
