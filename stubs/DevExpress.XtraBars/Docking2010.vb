@@ -1,4 +1,4 @@
-' Stand-in for DevExpress.XtraBars.Docking2010: DocumentManager and TabbedView show documents as tab pages; WindowsUIButtonPanel as a row of buttons raising ButtonChecked/ButtonUnchecked when a button's Checked changes.
+' Stand-in for DevExpress.XtraBars.Docking2010: DocumentManager and TabbedView show documents as tab pages, each document group its own tabs, the groups side by side or one above another; WindowsUIButtonPanel as a row of buttons raising ButtonChecked/ButtonUnchecked when a button's Checked changes.
 Imports System.ComponentModel
 Imports DevExpress.Utils
 Imports DevExpress.Utils.Menu
@@ -475,6 +475,8 @@ Namespace DevExpress.XtraBars.Docking2010.Views.Tabbed
         End Sub
         Public ReadOnly Property Items As New List(Of Document)
         Public ReadOnly Property Properties As New DocumentGroupProperties
+        ''' <summary>The group's tabs in the view.</summary>
+        Friend Tabs As DocumentsHost
     End Class
 
     Public Class DocumentCollection
@@ -527,15 +529,30 @@ Namespace DevExpress.XtraBars.Docking2010.Views.Tabbed
             Return mView.MoveDoc(document, position)
         End Function
 
+        ''' <summary>Moves the document to a new group after the others, the groups laid out as orientation says.</summary>
         Public Function CreateNewDocumentGroup(document As BaseDocument, orientation As Orientation) As Boolean
-            Return mView.Documents.Contains(document)
+            mView.Orientation = orientation
+            Return CreateNewDocumentGroup(document)
         End Function
 
         Public Function CreateNewDocumentGroup(document As BaseDocument) As Boolean
-            Return mView.Documents.Contains(document)
+            Dim d = TryCast(document, Document)
+            If d Is Nothing OrElse Not mView.Documents.Contains(d) Then Return False
+            For Each g In mView.DocumentGroups
+                g.Items.RemoveAll(Function(x) x Is d)
+            Next
+            Dim NewGroup As New DocumentGroup
+            NewGroup.Items.Add(d)
+            mView.DocumentGroups.Add(NewGroup)
+            mView.ShowDocuments()
+            Return True
         End Function
 
+        ''' <summary>Puts every document back in the first group.</summary>
         Public Sub ResetLayout()
+            For Each g In mView.DocumentGroups.Skip(1)
+                g.Items.Clear()
+            Next
             mView.ShowDocuments()
         End Sub
 
@@ -548,7 +565,8 @@ Namespace DevExpress.XtraBars.Docking2010.Views.Tabbed
     Public Class TabbedView
         Inherits BaseView
 
-        Private mTabs As DocumentsHost
+        ' The area the groups' tabs share, side by side (Orientation Horizontal) or one above another.
+        Private mArea As Panel
         Private mActive As BaseDocument
         Private mUpdate As Integer
         Private mSwitching As Boolean
@@ -579,6 +597,7 @@ Namespace DevExpress.XtraBars.Docking2010.Views.Tabbed
 
         Public ReadOnly Property Documents As DocumentCollection
         Public ReadOnly Property DocumentGroups As New List(Of DocumentGroup)
+        Public Property Orientation As Orientation = Orientation.Horizontal
         Public ReadOnly Property FloatDocuments As New List(Of BaseDocument)
         Public ReadOnly Property FloatPanels As New List(Of Object)
         Public ReadOnly Property Controller As TabbedViewController
@@ -602,38 +621,63 @@ Namespace DevExpress.XtraBars.Docking2010.Views.Tabbed
 
         Public ReadOnly Property Bounds As Rectangle
             Get
-                If mTabs Is Nothing Then Return Rectangle.Empty
-                Return mTabs.Bounds
+                If mArea Is Nothing Then Return Rectangle.Empty
+                Return mArea.Bounds
             End Get
         End Property
 
         Friend Overrides Sub Attach(manager As DocumentManager)
             MyBase.Attach(manager)
             If manager.ContainerControl Is Nothing Then Return
-            If mTabs Is Nothing Then
-                mTabs = New DocumentsHost With {.Dock = DockStyle.Fill}
-                AddHandler mTabs.SelectedIndexChanged, AddressOf OnTabChanged
-                AddHandler mTabs.MouseUp, AddressOf OnTabMouseUp
-                AddHandler mTabs.Selecting, AddressOf OnTabSelecting
+            If mArea Is Nothing Then
+                mArea = New Panel With {.Dock = DockStyle.Fill}
+                AddHandler mArea.Resize, Sub(s, e) ArrangeGroups()
             End If
-            If mTabs.Parent IsNot manager.ContainerControl Then
-                manager.ContainerControl.Controls.Add(mTabs)
-                mTabs.BringToFront()
+            If mArea.Parent IsNot manager.ContainerControl Then
+                manager.ContainerControl.Controls.Add(mArea)
+                mArea.BringToFront()
                 ' Documents naming a control (a dock panel) find it once the form has made its controls.
                 AddHandler manager.ContainerControl.HandleCreated, Sub(s, e) ShowDocuments()
             End If
             ShowDocuments()
         End Sub
 
-        ''' <summary>Gives each document (not floating) a tab page holding its control.</summary>
+        ''' <summary>Gives each document (not floating) a tab page holding its control, in its group's tabs.</summary>
         Friend Sub ShowDocuments()
-            If mTabs Is Nothing OrElse mUpdate > 0 Then Return
+            If mArea Is Nothing OrElse mUpdate > 0 Then Return
+            If DocumentGroups.Count = 0 Then DocumentGroups.Add(New DocumentGroup)
             For Each g In DocumentGroups
                 For Each d In g.Items
                     If Not Documents.Contains(d) Then Documents.Add(d)
                 Next
             Next
-            For Each d In Documents
+            ' A group left empty goes.
+            Dim Emptied = DocumentGroups.Skip(1).Where(Function(x) x.Items.Count = 0).ToList()
+            DocumentGroups.RemoveAll(Function(x) Emptied.Contains(x))
+            For Each g In DocumentGroups
+                If g.Tabs Is Nothing Then
+                    g.Tabs = New DocumentsHost
+                    AddHandler g.Tabs.SelectedIndexChanged, AddressOf OnTabChanged
+                    AddHandler g.Tabs.Enter, AddressOf OnTabChanged
+                    AddHandler g.Tabs.MouseUp, AddressOf OnTabMouseUp
+                    AddHandler g.Tabs.Selecting, AddressOf OnTabSelecting
+                    mArea.Controls.Add(g.Tabs)
+                End If
+                ShowGroup(g)
+            Next
+            ' Their tabs go once their pages are in other groups.
+            For Each g In Emptied.Where(Function(x) x.Tabs IsNot Nothing)
+                g.Tabs.Dispose()
+            Next
+            ArrangeGroups()
+            RaiseEvent Layout(Me, EventArgs.Empty)
+        End Sub
+
+        ' The first group shows the documents of no other group.
+        Private Sub ShowGroup(g As DocumentGroup)
+            Dim Docs As IEnumerable(Of BaseDocument) = g.Items
+            If g Is DocumentGroups(0) Then Docs = Documents.Where(Function(x) Not DocumentGroups.Skip(1).Any(Function(o) o.Items.Contains(TryCast(x, Document))))
+            For Each d In Docs
                 d.View = Me
                 If d.Control Is Nothing AndAlso d.ControlName <> "" AndAlso Manager IsNot Nothing Then
                     Dim found = Manager.ContainerControl.Controls.Find(d.ControlName, True)
@@ -651,11 +695,31 @@ Namespace DevExpress.XtraBars.Docking2010.Views.Tabbed
                     End If
                     d.Control.Visible = True
                 End If
-                If Not mTabs.TabPages.Contains(d.Page) Then mTabs.TabPages.Add(d.Page)
+                If d.Page.Parent IsNot g.Tabs Then
+                    If HostOf(d) IsNot Nothing Then HostOf(d).TabPages.Remove(d.Page)
+                    g.Tabs.TabPages.Add(d.Page)
+                End If
                 d.UpdatePage()
             Next
-            RaiseEvent Layout(Me, EventArgs.Empty)
         End Sub
+
+        ''' <summary>Shares the area among the groups' tabs in the order of the groups.</summary>
+        Private Sub ArrangeGroups()
+            Dim n As Integer = DocumentGroups.Count
+            For i As Integer = 0 To n - 1
+                If DocumentGroups(i).Tabs Is Nothing Then Continue For
+                If Orientation = Orientation.Horizontal Then
+                    DocumentGroups(i).Tabs.Bounds = Rectangle.FromLTRB(mArea.Width * i \ n, 0, mArea.Width * (i + 1) \ n, mArea.Height)
+                Else
+                    DocumentGroups(i).Tabs.Bounds = Rectangle.FromLTRB(0, mArea.Height * i \ n, mArea.Width, mArea.Height * (i + 1) \ n)
+                End If
+            Next
+        End Sub
+
+        Private Function HostOf(d As BaseDocument) As DocumentsHost
+            If d.Page Is Nothing Then Return Nothing
+            Return TryCast(d.Page.Parent, DocumentsHost)
+        End Function
 
         Public Function AddDocument(control As Control) As BaseDocument
             Dim d As New Document With {.Control = control, .View = Me}
@@ -685,7 +749,7 @@ Namespace DevExpress.XtraBars.Docking2010.Views.Tabbed
                 Return True
             End If
             ShowDocuments()
-            If d.Page IsNot Nothing AndAlso mTabs IsNot Nothing Then mTabs.SelectedTab = d.Page
+            If HostOf(d) IsNot Nothing Then HostOf(d).SelectedTab = d.Page
             SetActive(d)
             Return True
         End Function
@@ -708,10 +772,14 @@ Namespace DevExpress.XtraBars.Docking2010.Views.Tabbed
             If e.Cancel Then Return False
             Dim r As New ControlReleasingEventArgs(d)
             RaiseEvent ControlReleasing(Me, r)
+            Dim Tabs = HostOf(d)
             Documents.Remove(d)
             FloatDocuments.Remove(d)
+            For Each g In DocumentGroups
+                g.Items.RemoveAll(Function(x) x Is d)
+            Next
             If d.Page IsNot Nothing Then
-                If mTabs IsNot Nothing Then mTabs.TabPages.Remove(d.Page)
+                If Tabs IsNot Nothing Then Tabs.TabPages.Remove(d.Page)
                 d.Page.Controls.Clear()
                 d.Page.Dispose()
                 d.Page = Nothing
@@ -727,7 +795,7 @@ Namespace DevExpress.XtraBars.Docking2010.Views.Tabbed
             End If
             If mActive Is d Then
                 mActive = Nothing
-                If mTabs IsNot Nothing AndAlso mTabs.SelectedTab IsNot Nothing Then OnTabChanged(mTabs, EventArgs.Empty)
+                If Tabs IsNot Nothing AndAlso Tabs.SelectedTab IsNot Nothing Then OnTabChanged(Tabs, EventArgs.Empty)
             End If
             RaiseEvent DocumentClosed(Me, New DocumentEventArgs(d))
             Return True
@@ -738,7 +806,7 @@ Namespace DevExpress.XtraBars.Docking2010.Views.Tabbed
             Dim e As New DocumentCancelEventArgs(d)
             RaiseEvent BeginFloating(Me, e)
             If e.Cancel Then Return False
-            If d.Page IsNot Nothing AndAlso mTabs IsNot Nothing Then mTabs.TabPages.Remove(d.Page)
+            If HostOf(d) IsNot Nothing Then HostOf(d).TabPages.Remove(d.Page)
             Dim f As New Form With {.Text = If(d.Caption <> "", d.Caption, If(d.Tag IsNot Nothing, d.Tag.ToString(), "")),
                                     .ClientSize = If(d.FloatSize, New Size(640, 480)), .ShowInTaskbar = False}
             If d.FloatLocation.HasValue Then
@@ -772,17 +840,18 @@ Namespace DevExpress.XtraBars.Docking2010.Views.Tabbed
         End Sub
 
         Friend Function MoveDoc(d As BaseDocument, position As Integer) As Boolean
-            If d Is Nothing OrElse d.Page Is Nothing OrElse mTabs Is Nothing Then Return False
+            If d Is Nothing OrElse HostOf(d) Is Nothing Then Return False
+            Dim Tabs = HostOf(d)
             mSwitching = True
             Try
-                mTabs.TabPages.Remove(d.Page)
-                mTabs.TabPages.Insert(Math.Max(0, Math.Min(position, mTabs.TabPages.Count)), d.Page)
+                Tabs.TabPages.Remove(d.Page)
+                Tabs.TabPages.Insert(Math.Max(0, Math.Min(position, Tabs.TabPages.Count)), d.Page)
                 Documents.Remove(d)
                 Documents.Insert(Math.Max(0, Math.Min(position, Documents.Count)), d)
             Finally
                 mSwitching = False
             End Try
-            If mActive IsNot Nothing AndAlso mActive.Page IsNot Nothing Then mTabs.SelectedTab = mActive.Page
+            If mActive IsNot Nothing AndAlso HostOf(mActive) IsNot Nothing Then HostOf(mActive).SelectedTab = mActive.Page
             Return True
         End Function
 
@@ -790,8 +859,8 @@ Namespace DevExpress.XtraBars.Docking2010.Views.Tabbed
             Dim menu As New DXPopupMenu
             Dim e As New PopupMenuShowingEventArgs(menu, mActive)
             RaiseEvent PopupMenuShowing(Me, e)
-            If e.Cancel OrElse menu.Items.Count = 0 OrElse mTabs Is Nothing Then Return
-            menu.ToContextMenuStrip().Show(mTabs, mTabs.PointToClient(If(Manager IsNot Nothing AndAlso Manager.ContainerControl IsNot Nothing, Manager.ContainerControl.PointToScreen(location), location)))
+            If e.Cancel OrElse menu.Items.Count = 0 OrElse mArea Is Nothing Then Return
+            menu.ToContextMenuStrip().Show(mArea, mArea.PointToClient(If(Manager IsNot Nothing AndAlso Manager.ContainerControl IsNot Nothing, Manager.ContainerControl.PointToScreen(location), location)))
         End Sub
 
         Private Function DocOfPage(p As TabPage) As BaseDocument
@@ -810,13 +879,15 @@ Namespace DevExpress.XtraBars.Docking2010.Views.Tabbed
             If args.Cancel Then e.Cancel = True
         End Sub
 
+        ' A tab picked, or a click into a group, activates the group's shown document.
         Private Sub OnTabChanged(sender As Object, e As EventArgs)
-            If mSwitching OrElse mTabs.SelectedTab Is Nothing Then Return
-            SetActive(DocOfPage(mTabs.SelectedTab))
+            Dim Tabs = CType(sender, DocumentsHost)
+            If mSwitching OrElse Tabs.SelectedTab Is Nothing Then Return
+            SetActive(DocOfPage(Tabs.SelectedTab))
         End Sub
 
         Private Sub OnTabMouseUp(sender As Object, e As MouseEventArgs)
-            If e.Button = MouseButtons.Right Then ShowMenu(If(Manager IsNot Nothing AndAlso Manager.ContainerControl IsNot Nothing, Manager.ContainerControl.PointToClient(mTabs.PointToScreen(e.Location)), e.Location))
+            If e.Button = MouseButtons.Right Then ShowMenu(If(Manager IsNot Nothing AndAlso Manager.ContainerControl IsNot Nothing, Manager.ContainerControl.PointToClient(CType(sender, Control).PointToScreen(e.Location)), e.Location))
         End Sub
     End Class
 

@@ -424,4 +424,33 @@ Public Class WorkspaceScenarioTests
         GetType(MDI_Form).GetMethod("Command_Click", Hidden).Invoke(FORMMDI, New Object() {Command, New C1.Win.C1Command.ClickEventArgs(New C1.Win.C1Command.C1CommandLink(Command))})
     End Sub
 
+    ' Arrange, Primary Windows: Two Vertical Panes puts the Output window in a pane of its own right
+    ' of the workspace's, each half the width; Two Horizontal Panes puts it below; Tile Four Panes
+    ' sets the workspace, Output, Graph Results and Model Data side by side; Reset Panes puts all in
+    ' one pane again.
+    <Fact>
+    Public Sub PrimaryWindowLayoutsSplitThePanes()
+        ClickCommand(FORMMenus.TB_WindowVert2)
+        Assert.Equal(Pane(FORMWorkspace).Right, Pane(FORMOutput).Left)
+        Assert.Equal(Pane(FORMWorkspace).Top, Pane(FORMOutput).Top)
+        Assert.InRange(Pane(FORMOutput).Width - Pane(FORMWorkspace).Width, -1, 1)
+        ClickCommand(FORMMenus.tb_WindowHorz2)
+        Assert.Equal(Pane(FORMWorkspace).Bottom, Pane(FORMOutput).Top)
+        ClickCommand(FORMMenus.tb_windowTile4)
+        Dim Windows As Form() = {FORMWorkspace, FORMOutput, FormGraphTabber, FORMInput}
+        For i As Integer = 1 To 3
+            Assert.Equal(Pane(Windows(i - 1)).Right, Pane(Windows(i)).Left)
+        Next
+        ClickCommand(FORMMenus.TB_WindowReset)
+        Assert.All(Windows, Sub(w) Assert.Same(Pane(FORMWorkspace), Pane(w)))
+    End Sub
+
+    ' The tabs of the pane that shows a primary window.
+    Private Shared Function Pane(ByVal Window As Control) As Control
+        Do Until TypeOf Window Is DevExpress.XtraBars.Docking2010.DocumentsHost
+            Window = Window.Parent
+        Loop
+        Return Window
+    End Function
+
 End Class
