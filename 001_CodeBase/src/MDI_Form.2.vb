@@ -322,8 +322,31 @@ Partial Public Class MDI_Form
     End Sub
 
     Public Sub MNU_EditRenumber()
-        FORMWorkspace.RenumberAutomatic()
+        If RenumberPageOK("Renumber Automatic") Then FORMWorkspace.RenumberAutomatic()
     End Sub
+
+    ''' <summary>
+    ''' A renumber page in a window of its own: the user picks what to renumber and the numbers, and
+    ''' its button, OK here, sets them on the side panel's page, which the renumbering reads.
+    ''' </summary>
+    Private Function RenumberPageOK(ByVal Title As String) As Boolean
+        Using Page As New WrkspaceRenumberUC With {.Text = Title, .FormBorderStyle = FormBorderStyle.FixedDialog, .MaximizeBox = False, .MinimizeBox = False,
+                                                 .ShowInTaskbar = False, .StartPosition = FormStartPosition.CenterParent, .ClientSize = New Size(262, 320)}
+            ' The wizard's instructions are not for these commands.
+            Page.LBL_RenumberInstructions.Visible = False
+            Page.BTN_CloseRenumber.Text = "OK"
+            Page.BTN_CloseRenumber.DialogResult = DialogResult.OK
+            If Page.ShowDialog(Me) <> DialogResult.OK Then Return False
+            For Each Box As Control In {Page.FRM_ObjectRenumber, Page.FRM_NumberConflicts}
+                For Each Opt As RadioButton In Box.Controls
+                    CType(Renumberer.Controls.Find(Opt.Name, True)(0), RadioButton).Checked = Opt.Checked
+                Next
+            Next
+            Renumberer.TXT_NextNumber.Text = Page.TXT_NextNumber.Text
+            Renumberer.TXT_RenumberIncrement.Text = Page.TXT_RenumberIncrement.Text
+        End Using
+        Return True
+    End Function
 
     ''' <summary>
     ''' Starts the renumber wizard, or ends it when it runs.
@@ -340,7 +363,7 @@ Partial Public Class MDI_Form
     End Sub
 
     Public Sub MNU_EditRenumberIncrement()
-        FORMWorkspace.RenumberIncrement()
+        If RenumberPageOK("Renumber Increment") Then FORMWorkspace.RenumberIncrement()
     End Sub
 
     Public Sub MNU_EditGlobalPipes()

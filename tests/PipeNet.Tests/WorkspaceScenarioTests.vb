@@ -251,9 +251,9 @@ Public Class WorkspaceScenarioTests
     End Sub
 
     ' Edit, Renumber, Wizard with next number 10 and step 5 (junctions only): a click on J3 in the
-    ' renumber overlay makes it J10 and its pipes' ends follow; Wizard again ends the mode. Automatic
-    ' from 100 then numbers the junctions in the order of their numbers (1, 2, 4, 10): 100, 105,
-    ' 115, 110 for J1, J2, J3, J4.
+    ' renumber overlay makes it J10 and its pipes' ends follow; Wizard again ends the mode. Automatic,
+    ' given junctions only from 100 by 5 in its window, then numbers the junctions in the order of
+    ' their numbers (1, 2, 4, 10): 100, 105, 115, 110 for J1, J2, J3, J4.
     <Fact>
     Public Sub RenumberWizardAndAutomatic()
         BuildFourJunctionModel(100)
@@ -271,7 +271,12 @@ Public Class WorkspaceScenarioTests
         Assert.Equal(workspaceModeEnum.workspaceModeNone, FORMWorkspace.WorkspaceMode)
         Assert.False(FORMWorkspace.DiagramRenumber.Visible)
 
-        FORMMDI.Renumberer.TXT_NextNumber.Text = "100"
+        Dialogs.Answer(Of WrkspaceRenumberUC)(Sub(f)
+                                                  f.OPT_ObjectRenumber_JctOnly.Checked = True
+                                                  f.TXT_NextNumber.Text = "100"
+                                                  f.TXT_RenumberIncrement.Text = "5"
+                                                  f.BTN_CloseRenumber.PerformClick()
+                                              End Sub)
         ClickCommand(FORMMenus.tb_Edit_RenumberAutomatic)
         Assert.Equal({100, 105, 115, 110}, Enumerable.Range(1, 4).Select(Function(j) JctObj(j).Number).ToArray())
         Assert.Equal(115, PipeObj(3).UpstreamJctLabel)
@@ -443,6 +448,24 @@ Public Class WorkspaceScenarioTests
         Next
         ClickCommand(FORMMenus.TB_WindowReset)
         Assert.All(Windows, Sub(w) Assert.Same(Pane(FORMWorkspace), Pane(w)))
+    End Sub
+
+    ' Edit, Renumber, Automatic... asks in its window what to renumber and the numbers: pipes with
+    ' their upstream junction from 10 by 10 make P1, P2, P3 10, 20, 30 and J1, J2, J3 10, 20, 30;
+    ' J4, only downstream of P3, keeps 4, and the pipes' ends follow (P1 runs to J20).
+    <Fact>
+    Public Sub RenumberAutomaticTakesWhatItsWindowAsks()
+        BuildFourJunctionModel(100)
+        Dialogs.Answer(Of WrkspaceRenumberUC)(Sub(f)
+                                                  f.OPT_ObjectRenumber_PipesUpJct.Checked = True
+                                                  f.TXT_NextNumber.Text = "10"
+                                                  f.TXT_RenumberIncrement.Text = "10"
+                                                  f.BTN_CloseRenumber.PerformClick()
+                                              End Sub)
+        ClickCommand(FORMMenus.tb_Edit_RenumberAutomatic)
+        Assert.Equal({10, 20, 30}, Enumerable.Range(1, 3).Select(Function(p) PipeObj(p).Number).ToArray())
+        Assert.Equal({10, 20, 30, 4}, Enumerable.Range(1, 4).Select(Function(j) JctObj(j).Number).ToArray())
+        Assert.Equal(20, PipeObj(1).DownstreamJctLabel)
     End Sub
 
     ' The tabs of the pane that shows a primary window.
