@@ -20,6 +20,7 @@ Partial Friend Class WorkspaceForm
 
         Dim PipeNum As Integer
         ExitLoop = False
+        FORMMDI.Renumberer.FillEmptyBoxes()
         PipeNum = CLong(FORMMDI.Renumberer.TXT_NextNumber.Text)
 
         If PipeIndex <= 0 Then Exit Sub
@@ -158,6 +159,7 @@ Partial Friend Class WorkspaceForm
 
         Dim JctNum As Integer
 
+        FORMMDI.Renumberer.FillEmptyBoxes()
         JctNum = CLong(FORMMDI.Renumberer.TXT_NextNumber.Text)
 
         If JctIndex <= 0 Then Exit Sub
@@ -312,6 +314,7 @@ Partial Friend Class WorkspaceForm
 
         ClearOutputWindows(False, True, False, False, False)
         RenumberFlag = True
+        FORMMDI.Renumberer.FillEmptyBoxes()
         For Each Index As Integer In Indexes
             If Increment Then FORMMDI.Renumberer.TXT_NextNumber.Text = ToSTR(NumberOf(Index) + CInt(FORMMDI.Renumberer.TXT_RenumberIncrement.Text))
             If IsJct Then RenumberJct(Index) Else RenumberPipe(Index)

@@ -97,6 +97,15 @@ Public Class WrkspaceRenumberUC
         End With
     End Sub
 
+    ''' <summary>
+    ''' An emptied box counts as the 1 its Leave handler puts in: a click on the workspace moves the
+    ''' focus to another form and raises no Leave.
+    ''' </summary>
+    Friend Sub FillEmptyBoxes()
+        TXT_NextNumber_Leave(TXT_NextNumber, EventArgs.Empty)
+        TXT_RenumberIncrement_Leave(TXT_RenumberIncrement, EventArgs.Empty)
+    End Sub
+
     Private Sub WrkspaceRenumberUC_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Call CommonControls.SetFonts(Me)
         ' The boxes open as their Leave handlers leave an empty box, so the first click has a

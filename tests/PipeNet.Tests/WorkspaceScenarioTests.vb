@@ -468,6 +468,22 @@ Public Class WorkspaceScenarioTests
         Assert.Equal(20, PipeObj(1).DownstreamJctLabel)
     End Sub
 
+    ' Edit, Renumber, Wizard, junctions only, next number 2 and the increment box emptied (taken as
+    ' the 1 its Leave handler puts in, which a click on the workspace does not raise): a click on J4
+    ' passes the taken 2, 3 and 4 and gives 5, one on J3 gives 6, and the next number is 7.
+    <Fact>
+    Public Sub RenumberWithTheIncrementEmptiedStepsByOne()
+        BuildFourJunctionModel(100)
+        ClickCommand(FORMMenus.tb_Edit_RenumberWizard)
+        FORMMDI.Renumberer.OPT_ObjectRenumber_JctOnly.Checked = True
+        FORMMDI.Renumberer.TXT_NextNumber.Text = "2"
+        FORMMDI.Renumberer.TXT_RenumberIncrement.Text = ""
+        RenumberClick(4)
+        RenumberClick(3)
+        Assert.Equal({1, 2, 6, 5}, Enumerable.Range(1, 4).Select(Function(j) JctObj(j).Number).ToArray())
+        Assert.Equal("7", FORMMDI.Renumberer.TXT_NextNumber.Text)
+    End Sub
+
     ' The tabs of the pane that shows a primary window.
     Private Shared Function Pane(ByVal Window As Control) As Control
         Do Until TypeOf Window Is DevExpress.XtraBars.Docking2010.DocumentsHost
