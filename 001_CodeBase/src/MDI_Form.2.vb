@@ -286,31 +286,66 @@ Partial Public Class MDI_Form
     End Sub
 
     ''' <summary>
-    ''' Select Special limited to one kind of object.
+    ''' Edit, Select Flow Path: the path of each selected pipe, and of each pipe of a selected junction,
+    ''' runs from its first pipe (FirstPipeInPath) through the junctions of two pipes (not tanks) to
+    ''' the junction or open end that ends it. Its pipes, its junctions or both are selected, with or
+    ''' without the junctions that end it.
     ''' </summary>
-    Private Sub ShowSelectSpecial(ByVal ObjType As COMPDATA.objtypesEnum)
-        Dim SPF As New SelectSpecialForm
-        SPF.AllowOnlyObjType = ObjType
-        SPF.ShowDialog(Me)
+    Private Sub SelectFlowPath(ByVal Pipes As Boolean, ByVal Jcts As Boolean, ByVal Ends As Boolean)
+        Dim PassThrough As Func(Of Integer, Boolean) = Function(J) JctObj(J).NumberOfPipes = 2 And JctObj(J).JctType <> JunctionTypeEnum.TANK
+        Dim Anchors As New List(Of Integer), PathPipes As New List(Of Integer), PathJcts As New List(Of Integer)
+        For i As Integer = 1 To NumberSelectedPipes
+            Anchors.Add(SelectPipeArray(i))
+        Next
+        For i As Integer = 1 To NumberSelectedJunctions
+            For k As Integer = 1 To JctObj(SelectJctArray(i)).NumberOfPipes
+                Anchors.Add(PipeIndexFromTag(Math.Abs(JctObj(SelectJctArray(i)).PipeNumber(k))))
+            Next
+        Next
+        For Each Anchor As Integer In Anchors
+            Dim Pipe, FromJct As Integer
+            FirstPipeInPath(Anchor, Pipe, FromJct)
+            ' Each pipe leads from the junction before it to the next one, until a junction that is
+            ' no pass-through, an open end, or the first pipe again (a ring).
+            Do While Pipe > 0 AndAlso Not PathPipes.Contains(Pipe)
+                PathPipes.Add(Pipe)
+                Dim ToJct As Integer = JctIndexFromTag(PipeObj(Pipe).UpstreamJctLabel)
+                If ToJct = FromJct Then ToJct = JctIndexFromTag(PipeObj(Pipe).DownstreamJctLabel)
+                If ToJct <= 0 OrElse Not PassThrough(ToJct) Then Exit Do
+                FromJct = ToJct
+                If PipeIndexFromTag(Math.Abs(JctObj(ToJct).PipeNumber(1))) = Pipe Then
+                    Pipe = PipeIndexFromTag(Math.Abs(JctObj(ToJct).PipeNumber(2)))
+                Else
+                    Pipe = PipeIndexFromTag(Math.Abs(JctObj(ToJct).PipeNumber(1)))
+                End If
+            Loop
+        Next
+        For Each Pipe As Integer In PathPipes
+            For Each J As Integer In {JctIndexFromTag(PipeObj(Pipe).UpstreamJctLabel), JctIndexFromTag(PipeObj(Pipe).DownstreamJctLabel)}
+                If J > 0 AndAlso Not PathJcts.Contains(J) AndAlso (Ends OrElse PassThrough(J)) Then PathJcts.Add(J)
+            Next
+        Next
+
+        FORMWorkspace.DiagramWS.Selection.Clear()
+        If Pipes Then PathPipes.ForEach(Sub(P) FORMWorkspace.DiagramWS.Selection.Add(PipeObj(P).GoPipe))
+        If Jcts Then PathJcts.ForEach(Sub(J) FORMWorkspace.DiagramWS.Selection.Add(JctObj(J).GoJunction.Image))
+        FORMWorkspace.UpdateSelectionCount()
     End Sub
 
     Public Sub MNU_EditSelectPipes()
-        ShowSelectSpecial(COMPDATA.objtypesEnum.objtypePipe)
+        SelectFlowPath(True, False, False)
     End Sub
 
     Public Sub MNU_EditSelectJcts()
-        ShowSelectSpecial(COMPDATA.objtypesEnum.objtypeJct)
+        SelectFlowPath(False, True, True)
     End Sub
 
     Public Sub MNU_EditSelectObjects()
-        ShowSelectSpecial(COMPDATA.objtypesEnum.objtypeBoth)
+        SelectFlowPath(True, True, False)
     End Sub
 
-    ''' <summary>
-    ''' Selects the pipes and junctions selected last.
-    ''' </summary>
     Public Sub MNU_EditSelectObjEnds()
-        ReloadPreviousSelection()
+        SelectFlowPath(True, True, True)
     End Sub
 
     Public Sub MNU_EditSelectLinkedPipes()

@@ -484,6 +484,27 @@ Public Class WorkspaceScenarioTests
         Assert.Equal("7", FORMMDI.Renumberer.TXT_NextNumber.Text)
     End Sub
 
+    ' Edit, Select Flow Path on P3, picked by a click, with J2 a branch of three pipes (P4 to a
+    ' branch J5): the path runs P2, J3 (two pipes), P3 and ends at J2 and J4. All Objects Excluding
+    ' Endpoints selects P2, P3 and J3; Including Endpoints P2, P3 and J2, J3, J4.
+    <Fact>
+    Public Sub SelectFlowPathSelectsThePathOfAPipe()
+        BuildFourJunctionModel(100)
+        Dim Api As New AFTAPI.AFTAPIService
+        Assert.Equal("", Api.AFTAPIAddJctByCoords(JunctionTypeEnum.BRANCH, 5, 500, 100))
+        Assert.Equal("", Api.AFTAPIAddPipe(4, 2, 5))
+        AutoConnectAll(False)
+        Dim OnP3 As New Drawing.PointF((JctCentre(3).X + JctCentre(4).X) / 2, JctCentre(3).Y)
+        Dim Selected As Func(Of Integer()) = Function() Enumerable.Range(1, NumberSelectedPipes).Select(Function(i) PipeObj(SelectPipeArray(i)).Number).Concat(
+            Enumerable.Range(1, NumberSelectedJunctions).Select(Function(i) -JctObj(SelectJctArray(i)).Number)).ToArray()
+        Click(OnP3)
+        ClickCommand(FORMMenus.tb_Edit_SFP_AllObjectsExcluding)
+        Assert.Equal({2, 3, -3}, Selected())
+        Click(OnP3)
+        ClickCommand(FORMMenus.tb_Edit_SFP_AllObjectsIncluding)
+        Assert.Equal({2, 3, -2, -3, -4}, Selected())
+    End Sub
+
     ' The tabs of the pane that shows a primary window.
     Private Shared Function Pane(ByVal Window As Control) As Control
         Do Until TypeOf Window Is DevExpress.XtraBars.Docking2010.DocumentsHost
