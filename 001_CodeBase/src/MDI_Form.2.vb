@@ -918,9 +918,29 @@ Partial Public Class MDI_Form
     End Sub
 
     ''' <summary>
-    ''' Locations same as the parent scenario: this version has no routine for it.
+    ''' Arrange, Set Pipe and Junction Locations to Parent: each junction and pipe that the parent
+    ''' scenario has goes where the parent has it, read from the parent's data (which the scenario's
+    ''' load gathers) into a temporary object.
     ''' </summary>
     Public Sub MNU_ArrangeSetLocationsToParent()
+        Dim Tag As Integer, ParentData As String = ""
+        For i As Integer = 1 To ScenarioMgr.NumParentJcts
+            ScenarioMgr.GetParentJctInfo(i, Tag, ParentData)
+            If JctIndexFromTag(Tag) = 0 Then Continue For
+            Dim Parent As New CJctCommon With {.ThisIsATempObj = True}
+            Parent.ParseData(ParentData, True)
+            JctObj(JctIndexFromTag(Tag)).CenterX = Parent.CenterX
+            JctObj(JctIndexFromTag(Tag)).CenterY = Parent.CenterY
+        Next
+        For i As Integer = 1 To ScenarioMgr.NumParentPipes
+            ScenarioMgr.GetParentPipeInfo(i, Tag, ParentData)
+            If PipeIndexFromTag(Tag) = 0 Then Continue For
+            Dim Parent As New CPipe With {.ThisIsATempObj = True}
+            Parent.ParseData(ParentData)
+            Dim Points As Northwoods.Go.GoStroke = Parent.GoPipe.RealLink
+            CType(PipeObj(PipeIndexFromTag(Tag)).GoPipe.RealLink, Northwoods.Go.GoStroke).SetPoints(Enumerable.Range(0, Points.PointsCount).Select(Function(k) Points.GetPoint(k)).ToArray())
+        Next
+        ModelSavedFlag = False
     End Sub
 
     ''' <summary>

@@ -505,6 +505,20 @@ Public Class WorkspaceScenarioTests
         Assert.Equal({2, 3, -2, -3, -4}, Selected())
     End Sub
 
+    ' Arrange, Set Pipe and Junction Locations to Parent in a child scenario whose J2 was dragged
+    ' by (96, 64) puts J2, and P1's end on it, back where the base scenario has them.
+    <Fact>
+    Public Sub LocationsToParentUndoAChildsMove()
+        ModelWithAChild("Child", 1)
+        Dim Start As Drawing.PointF = JctCentre(2)
+        Click(Start)
+        Drag(Start, New Drawing.PointF(Start.X + 96, Start.Y + 64))
+        Assert.InRange(JctCentre(2).X - Start.X, 95, 97)
+        ClickCommand(FORMMenus.tb_Arrange_SetLocationsToParent)
+        Assert.Equal(Start, JctCentre(2))
+        Assert.Equal(Start, PipeObj(1).GoPipe.RealLink.GetPoint(1))
+    End Sub
+
     ' The tabs of the pane that shows a primary window.
     Private Shared Function Pane(ByVal Window As Control) As Control
         Do Until TypeOf Window Is DevExpress.XtraBars.Docking2010.DocumentsHost
