@@ -245,6 +245,8 @@ Partial Class GraphForm
     End Sub
 
     Public Sub MenuFormatEasy()
+        ' With no graph made yet the window formats this one, as GraphProcessEnd sets it once one is.
+        If FORMGraphChild Is Nothing Then Graph.SetGraphFormChild(Me)
         Dim frmToDock As New GraphFormattingForm
         frmToDock.StartPosition = FormStartPosition.CenterScreen
         ' Modal: returns only after the dialog is closed.
