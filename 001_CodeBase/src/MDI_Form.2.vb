@@ -126,12 +126,14 @@ Partial Public Class MDI_Form
     End Sub
 
     ''' <summary>
-    ''' Export of the output: the format dialog in export mode.
+    ''' Export of the output: the format dialog in export mode, set up from the Output window (its
+    ''' selections and usage, which the export type then titles "Export Output").
     ''' </summary>
     Public Sub MNU_FileExport()
         Dim TempForm As New PrintFormatForm
-        TempForm.FormatType = FormatOutputEnum.Export
+        SetActiveForm(FORMOutput)
         TempForm.SetUpFormBeforeLoad()
+        TempForm.FormatType = FormatOutputEnum.Export
         TempForm.ShowDialog(Me)
     End Sub
 
@@ -424,6 +426,7 @@ Partial Public Class MDI_Form
     Public Sub MNU_EditGroupCreate()
         Dim LocNameForm As New NameForm
         LocNameForm.Text = "Create Group"
+        LocNameForm.LBL_Header.Text = "Group Name:"
         If LocNameForm.ShowDialog(Me) <> DialogResult.OK Then Exit Sub
         If Not WkspGroups.AddGroup(LocNameForm.TXT_Name.Text) Then Exit Sub
         ' The new group, the last one, holds the selected pipes and junctions.
