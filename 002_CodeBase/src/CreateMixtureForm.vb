@@ -1118,7 +1118,8 @@ Friend Class CreateMixtureForm
             ' Rows below the last component have no CPMixture entry, so edits there are ignored.
             If .CurrentCell.RowIndex > TempMixFluid.CPNumFluidsInMixture Then Exit Sub
 
-            If .CurrentCell.Value Is Nothing OrElse CSingle(CStr(.CurrentCell.Value), False, False) = 0 Then
+            ' Text that is no number (CSingle's conversion error) goes on to the check below.
+            If .CurrentCell.Value Is Nothing OrElse (CSingle(CStr(.CurrentCell.Value), False, False) = 0 AndAlso Err().Number = 0) Then
                 Fraction = 0
             Else
                 Fraction = CSingle(CStr(.CurrentCell.Value), False, False)

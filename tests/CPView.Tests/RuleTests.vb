@@ -50,4 +50,32 @@ Public Class RuleTests
         Assert.Equal(0, MainForm.GRD_Output.RowCount)
     End Sub
 
+    ' In a mole mixture of water 15 and methane 85, water's grid cell edited to "4w" (text, which
+    ' the grid keeps in the cell) is refused with the message the fraction box gives; water keeps
+    ' its 15, so the mixture made with OK is water 15 and methane 85.
+    <Fact>
+    Public Sub TextInTheMixtureGridIsRefused()
+        Dialogs.AnswerMessage(DialogResult.OK)
+        Dialogs.Answer(Of CreateMixtureForm)(
+            Sub(frm)
+                FillFluidList(frm)
+                frm.OPT_MixtureBasis_Mole.Checked = True
+                For Each Part As String() In {New String() {"water", "15"}, New String() {"methane", "85"}}
+                    frm.LVW_AvailableFluids.SelectedItems.Clear()
+                    frm.LVW_AvailableFluids.Items.Cast(Of ListViewItem).First(Function(i) i.Text = Part(0)).Selected = True
+                    frm.TXT_Fraction.Text = Part(1)
+                    frm.BTN_AddToMixture.PerformClick()
+                Next
+                frm.GRD_Composition.CurrentCell = frm.GRD_Composition(2, 1)
+                frm.GRD_Composition.CurrentCell.Value = "4w"
+                GetType(DataGridView).GetMethod("OnCellEndEdit", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm.GRD_Composition, {New DataGridViewCellEventArgs(2, 1)})
+                frm.TXT_NewMixtureName.Text = "Wet methane"
+                frm.BTN_OK.PerformClick()
+                If frm.Visible Then frm.BTN_Cancel.PerformClick()
+            End Sub)
+        MainForm.BTN_CreateMixture.PerformClick()
+        Assert.Contains("Improper entry for Mixture Fraction.", Dialogs.Messages)
+        Assert.Equal({"water (15%)", "methane (85%)"}, MainForm.TVW_ProjectFluids.Nodes(0).Nodes.Cast(Of TreeNode).Select(Function(n) n.Text).ToArray())
+    End Sub
+
 End Class
