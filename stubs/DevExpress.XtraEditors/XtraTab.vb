@@ -319,7 +319,11 @@ Namespace DevExpress.XtraTab
                 If Not wanted.Cast(Of TabPage)().SequenceEqual(shown) Then
                     SuspendLayout()
                     For Each p In shown
-                        If Not wanted.Contains(TryCast(p, XtraTabPage)) Then MyBase.TabPages.Remove(p)
+                        If Not wanted.Contains(TryCast(p, XtraTabPage)) Then
+                            MyBase.TabPages.Remove(p)
+                            ' A page out of the tab row shows nothing (TabPage's own Visible does not hide it).
+                            CType(p, Control).Visible = False
+                        End If
                     Next
                     For i = 0 To wanted.Count - 1
                         Dim at = MyBase.TabPages.IndexOf(wanted(i))
