@@ -126,12 +126,14 @@ Partial Public Class MDI_Form
     End Sub
 
     ''' <summary>
-    ''' Export of the output: the format dialog in export mode.
+    ''' Export of the output: the format dialog in export mode, set up from the Output window (its
+    ''' selections and usage, which the export type then titles "Export Output").
     ''' </summary>
     Public Sub MNU_FileExport()
         Dim TempForm As New PrintFormatForm
-        TempForm.FormatType = FormatOutputEnum.Export
+        SetActiveForm(FORMOutput)
         TempForm.SetUpFormBeforeLoad()
+        TempForm.FormatType = FormatOutputEnum.Export
         TempForm.ShowDialog(Me)
     End Sub
 
@@ -291,31 +293,66 @@ Partial Public Class MDI_Form
     End Sub
 
     ''' <summary>
-    ''' Select Special limited to one kind of object.
+    ''' Edit, Select Flow Path: the path of each selected pipe, and of each pipe of a selected junction,
+    ''' runs from its first pipe (FirstPipeInPath) through the junctions of two pipes (not tanks) to
+    ''' the junction or open end that ends it. Its pipes, its junctions or both are selected, with or
+    ''' without the junctions that end it.
     ''' </summary>
-    Private Sub ShowSelectSpecial(ByVal ObjType As COMPDATA.objtypesEnum)
-        Dim SPF As New SelectSpecialForm
-        SPF.AllowOnlyObjType = ObjType
-        SPF.ShowDialog(Me)
+    Private Sub SelectFlowPath(ByVal Pipes As Boolean, ByVal Jcts As Boolean, ByVal Ends As Boolean)
+        Dim PassThrough As Func(Of Integer, Boolean) = Function(J) JctObj(J).NumberOfPipes = 2 And JctObj(J).JctType <> JunctionTypeEnum.TANK
+        Dim Anchors As New List(Of Integer), PathPipes As New List(Of Integer), PathJcts As New List(Of Integer)
+        For i As Integer = 1 To NumberSelectedPipes
+            Anchors.Add(SelectPipeArray(i))
+        Next
+        For i As Integer = 1 To NumberSelectedJunctions
+            For k As Integer = 1 To JctObj(SelectJctArray(i)).NumberOfPipes
+                Anchors.Add(PipeIndexFromTag(Math.Abs(JctObj(SelectJctArray(i)).PipeNumber(k))))
+            Next
+        Next
+        For Each Anchor As Integer In Anchors
+            Dim Pipe, FromJct As Integer
+            FirstPipeInPath(Anchor, Pipe, FromJct)
+            ' Each pipe leads from the junction before it to the next one, until a junction that is
+            ' no pass-through, an open end, or the first pipe again (a ring).
+            Do While Pipe > 0 AndAlso Not PathPipes.Contains(Pipe)
+                PathPipes.Add(Pipe)
+                Dim ToJct As Integer = JctIndexFromTag(PipeObj(Pipe).UpstreamJctLabel)
+                If ToJct = FromJct Then ToJct = JctIndexFromTag(PipeObj(Pipe).DownstreamJctLabel)
+                If ToJct <= 0 OrElse Not PassThrough(ToJct) Then Exit Do
+                FromJct = ToJct
+                If PipeIndexFromTag(Math.Abs(JctObj(ToJct).PipeNumber(1))) = Pipe Then
+                    Pipe = PipeIndexFromTag(Math.Abs(JctObj(ToJct).PipeNumber(2)))
+                Else
+                    Pipe = PipeIndexFromTag(Math.Abs(JctObj(ToJct).PipeNumber(1)))
+                End If
+            Loop
+        Next
+        For Each Pipe As Integer In PathPipes
+            For Each J As Integer In {JctIndexFromTag(PipeObj(Pipe).UpstreamJctLabel), JctIndexFromTag(PipeObj(Pipe).DownstreamJctLabel)}
+                If J > 0 AndAlso Not PathJcts.Contains(J) AndAlso (Ends OrElse PassThrough(J)) Then PathJcts.Add(J)
+            Next
+        Next
+
+        FORMWorkspace.DiagramWS.Selection.Clear()
+        If Pipes Then PathPipes.ForEach(Sub(P) FORMWorkspace.DiagramWS.Selection.Add(PipeObj(P).GoPipe))
+        If Jcts Then PathJcts.ForEach(Sub(J) FORMWorkspace.DiagramWS.Selection.Add(JctObj(J).GoJunction.Image))
+        FORMWorkspace.UpdateSelectionCount()
     End Sub
 
     Public Sub MNU_EditSelectPipes()
-        ShowSelectSpecial(COMPDATA.objtypesEnum.objtypePipe)
+        SelectFlowPath(True, False, False)
     End Sub
 
     Public Sub MNU_EditSelectJcts()
-        ShowSelectSpecial(COMPDATA.objtypesEnum.objtypeJct)
+        SelectFlowPath(False, True, True)
     End Sub
 
     Public Sub MNU_EditSelectObjects()
-        ShowSelectSpecial(COMPDATA.objtypesEnum.objtypeBoth)
+        SelectFlowPath(True, True, False)
     End Sub
 
-    ''' <summary>
-    ''' Selects the pipes and junctions selected last.
-    ''' </summary>
     Public Sub MNU_EditSelectObjEnds()
-        ReloadPreviousSelection()
+        SelectFlowPath(True, True, True)
     End Sub
 
     Public Sub MNU_EditSelectLinkedPipes()
@@ -327,8 +364,31 @@ Partial Public Class MDI_Form
     End Sub
 
     Public Sub MNU_EditRenumber()
-        FORMWorkspace.RenumberAutomatic()
+        If RenumberPageOK("Renumber Automatic") Then FORMWorkspace.RenumberAutomatic()
     End Sub
+
+    ''' <summary>
+    ''' A renumber page in a window of its own: the user picks what to renumber and the numbers, and
+    ''' its button, OK here, sets them on the side panel's page, which the renumbering reads.
+    ''' </summary>
+    Private Function RenumberPageOK(ByVal Title As String) As Boolean
+        Using Page As New WrkspaceRenumberUC With {.Text = Title, .FormBorderStyle = FormBorderStyle.FixedDialog, .MaximizeBox = False, .MinimizeBox = False,
+                                                 .ShowInTaskbar = False, .StartPosition = FormStartPosition.CenterParent, .ClientSize = New Size(262, 320)}
+            ' The wizard's instructions are not for these commands.
+            Page.LBL_RenumberInstructions.Visible = False
+            Page.BTN_CloseRenumber.Text = "OK"
+            Page.BTN_CloseRenumber.DialogResult = DialogResult.OK
+            If Page.ShowDialog(Me) <> DialogResult.OK Then Return False
+            For Each Box As Control In {Page.FRM_ObjectRenumber, Page.FRM_NumberConflicts}
+                For Each Opt As RadioButton In Box.Controls
+                    CType(Renumberer.Controls.Find(Opt.Name, True)(0), RadioButton).Checked = Opt.Checked
+                Next
+            Next
+            Renumberer.TXT_NextNumber.Text = Page.TXT_NextNumber.Text
+            Renumberer.TXT_RenumberIncrement.Text = Page.TXT_RenumberIncrement.Text
+        End Using
+        Return True
+    End Function
 
     ''' <summary>
     ''' Starts the renumber wizard, or ends it when it runs.
@@ -345,7 +405,7 @@ Partial Public Class MDI_Form
     End Sub
 
     Public Sub MNU_EditRenumberIncrement()
-        FORMWorkspace.RenumberIncrement()
+        If RenumberPageOK("Renumber Increment") Then FORMWorkspace.RenumberIncrement()
     End Sub
 
     Public Sub MNU_EditGlobalPipes()
@@ -390,6 +450,7 @@ Partial Public Class MDI_Form
     Public Sub MNU_EditGroupCreate()
         Dim LocNameForm As New NameForm
         LocNameForm.Text = "Create Group"
+        LocNameForm.LBL_Header.Text = "Group Name:"
         If LocNameForm.ShowDialog(Me) <> DialogResult.OK Then Exit Sub
         If Not WkspGroups.AddGroup(LocNameForm.TXT_Name.Text) Then Exit Sub
         ' The new group, the last one, holds the selected pipes and junctions.
@@ -893,9 +954,29 @@ Partial Public Class MDI_Form
     End Sub
 
     ''' <summary>
-    ''' Locations same as the parent scenario: this version has no routine for it.
+    ''' Arrange, Set Pipe and Junction Locations to Parent: each junction and pipe that the parent
+    ''' scenario has goes where the parent has it, read from the parent's data (which the scenario's
+    ''' load gathers) into a temporary object.
     ''' </summary>
     Public Sub MNU_ArrangeSetLocationsToParent()
+        Dim Tag As Integer, ParentData As String = ""
+        For i As Integer = 1 To ScenarioMgr.NumParentJcts
+            ScenarioMgr.GetParentJctInfo(i, Tag, ParentData)
+            If JctIndexFromTag(Tag) = 0 Then Continue For
+            Dim Parent As New CJctCommon With {.ThisIsATempObj = True}
+            Parent.ParseData(ParentData, True)
+            JctObj(JctIndexFromTag(Tag)).CenterX = Parent.CenterX
+            JctObj(JctIndexFromTag(Tag)).CenterY = Parent.CenterY
+        Next
+        For i As Integer = 1 To ScenarioMgr.NumParentPipes
+            ScenarioMgr.GetParentPipeInfo(i, Tag, ParentData)
+            If PipeIndexFromTag(Tag) = 0 Then Continue For
+            Dim Parent As New CPipe With {.ThisIsATempObj = True}
+            Parent.ParseData(ParentData)
+            Dim Points As Northwoods.Go.GoStroke = Parent.GoPipe.RealLink
+            CType(PipeObj(PipeIndexFromTag(Tag)).GoPipe.RealLink, Northwoods.Go.GoStroke).SetPoints(Enumerable.Range(0, Points.PointsCount).Select(Function(k) Points.GetPoint(k)).ToArray())
+        Next
+        ModelSavedFlag = False
     End Sub
 
     ''' <summary>

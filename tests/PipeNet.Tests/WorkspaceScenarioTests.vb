@@ -298,9 +298,9 @@ Public Class WorkspaceScenarioTests
     End Sub
 
     ' Edit, Renumber, Wizard with next number 10 and step 5 (junctions only): a click on J3 in the
-    ' renumber overlay makes it J10 and its pipes' ends follow; Wizard again ends the mode. Automatic
-    ' from 100 then numbers the junctions in the order of their numbers (1, 2, 4, 10): 100, 105,
-    ' 115, 110 for J1, J2, J3, J4.
+    ' renumber overlay makes it J10 and its pipes' ends follow; Wizard again ends the mode. Automatic,
+    ' given junctions only from 100 by 5 in its window, then numbers the junctions in the order of
+    ' their numbers (1, 2, 4, 10): 100, 105, 115, 110 for J1, J2, J3, J4.
     <Fact>
     Public Sub RenumberWizardAndAutomatic()
         BuildFourJunctionModel(100)
@@ -318,7 +318,12 @@ Public Class WorkspaceScenarioTests
         Assert.Equal(workspaceModeEnum.workspaceModeNone, FORMWorkspace.WorkspaceMode)
         Assert.False(FORMWorkspace.DiagramRenumber.Visible)
 
-        FORMMDI.Renumberer.TXT_NextNumber.Text = "100"
+        Dialogs.Answer(Of WrkspaceRenumberUC)(Sub(f)
+                                                  f.OPT_ObjectRenumber_JctOnly.Checked = True
+                                                  f.TXT_NextNumber.Text = "100"
+                                                  f.TXT_RenumberIncrement.Text = "5"
+                                                  f.BTN_CloseRenumber.PerformClick()
+                                              End Sub)
         ClickCommand(FORMMenus.tb_Edit_RenumberAutomatic)
         Assert.Equal({100, 105, 115, 110}, Enumerable.Range(1, 4).Select(Function(j) JctObj(j).Number).ToArray())
         Assert.Equal(115, PipeObj(3).UpstreamJctLabel)
@@ -470,5 +475,103 @@ Public Class WorkspaceScenarioTests
     Private Shared Sub ClickCommand(ByVal Command As C1.Win.C1Command.C1Command)
         GetType(MDI_Form).GetMethod("Command_Click", Hidden).Invoke(FORMMDI, New Object() {Command, New C1.Win.C1Command.ClickEventArgs(New C1.Win.C1Command.C1CommandLink(Command))})
     End Sub
+
+    ' Arrange, Primary Windows: Two Vertical Panes puts the Output window in a pane of its own right
+    ' of the workspace's, each half the width; Two Horizontal Panes puts it below; Tile Four Panes
+    ' sets the workspace, Output, Graph Results and Model Data side by side; Reset Panes puts all in
+    ' one pane again.
+    <Fact>
+    Public Sub PrimaryWindowLayoutsSplitThePanes()
+        ClickCommand(FORMMenus.TB_WindowVert2)
+        Assert.Equal(Pane(FORMWorkspace).Right, Pane(FORMOutput).Left)
+        Assert.Equal(Pane(FORMWorkspace).Top, Pane(FORMOutput).Top)
+        Assert.InRange(Pane(FORMOutput).Width - Pane(FORMWorkspace).Width, -1, 1)
+        ClickCommand(FORMMenus.tb_WindowHorz2)
+        Assert.Equal(Pane(FORMWorkspace).Bottom, Pane(FORMOutput).Top)
+        ClickCommand(FORMMenus.tb_windowTile4)
+        Dim Windows As Form() = {FORMWorkspace, FORMOutput, FormGraphTabber, FORMInput}
+        For i As Integer = 1 To 3
+            Assert.Equal(Pane(Windows(i - 1)).Right, Pane(Windows(i)).Left)
+        Next
+        ClickCommand(FORMMenus.TB_WindowReset)
+        Assert.All(Windows, Sub(w) Assert.Same(Pane(FORMWorkspace), Pane(w)))
+    End Sub
+
+    ' Edit, Renumber, Automatic... asks in its window what to renumber and the numbers: pipes with
+    ' their upstream junction from 10 by 10 make P1, P2, P3 10, 20, 30 and J1, J2, J3 10, 20, 30;
+    ' J4, only downstream of P3, keeps 4, and the pipes' ends follow (P1 runs to J20).
+    <Fact>
+    Public Sub RenumberAutomaticTakesWhatItsWindowAsks()
+        BuildFourJunctionModel(100)
+        Dialogs.Answer(Of WrkspaceRenumberUC)(Sub(f)
+                                                  f.OPT_ObjectRenumber_PipesUpJct.Checked = True
+                                                  f.TXT_NextNumber.Text = "10"
+                                                  f.TXT_RenumberIncrement.Text = "10"
+                                                  f.BTN_CloseRenumber.PerformClick()
+                                              End Sub)
+        ClickCommand(FORMMenus.tb_Edit_RenumberAutomatic)
+        Assert.Equal({10, 20, 30}, Enumerable.Range(1, 3).Select(Function(p) PipeObj(p).Number).ToArray())
+        Assert.Equal({10, 20, 30, 4}, Enumerable.Range(1, 4).Select(Function(j) JctObj(j).Number).ToArray())
+        Assert.Equal(20, PipeObj(1).DownstreamJctLabel)
+    End Sub
+
+    ' Edit, Renumber, Wizard, junctions only, next number 2 and the increment box emptied (taken as
+    ' the 1 its Leave handler puts in, which a click on the workspace does not raise): a click on J4
+    ' passes the taken 2, 3 and 4 and gives 5, one on J3 gives 6, and the next number is 7.
+    <Fact>
+    Public Sub RenumberWithTheIncrementEmptiedStepsByOne()
+        BuildFourJunctionModel(100)
+        ClickCommand(FORMMenus.tb_Edit_RenumberWizard)
+        FORMMDI.Renumberer.OPT_ObjectRenumber_JctOnly.Checked = True
+        FORMMDI.Renumberer.TXT_NextNumber.Text = "2"
+        FORMMDI.Renumberer.TXT_RenumberIncrement.Text = ""
+        RenumberClick(4)
+        RenumberClick(3)
+        Assert.Equal({1, 2, 6, 5}, Enumerable.Range(1, 4).Select(Function(j) JctObj(j).Number).ToArray())
+        Assert.Equal("7", FORMMDI.Renumberer.TXT_NextNumber.Text)
+    End Sub
+
+    ' Edit, Select Flow Path on P3, picked by a click, with J2 a branch of three pipes (P4 to a
+    ' branch J5): the path runs P2, J3 (two pipes), P3 and ends at J2 and J4. All Objects Excluding
+    ' Endpoints selects P2, P3 and J3; Including Endpoints P2, P3 and J2, J3, J4.
+    <Fact>
+    Public Sub SelectFlowPathSelectsThePathOfAPipe()
+        BuildFourJunctionModel(100)
+        Dim Api As New AFTAPI.AFTAPIService
+        Assert.Equal("", Api.AFTAPIAddJctByCoords(JunctionTypeEnum.BRANCH, 5, 500, 100))
+        Assert.Equal("", Api.AFTAPIAddPipe(4, 2, 5))
+        AutoConnectAll(False)
+        Dim OnP3 As New Drawing.PointF((JctCentre(3).X + JctCentre(4).X) / 2, JctCentre(3).Y)
+        Dim Selected As Func(Of Integer()) = Function() Enumerable.Range(1, NumberSelectedPipes).Select(Function(i) PipeObj(SelectPipeArray(i)).Number).Concat(
+            Enumerable.Range(1, NumberSelectedJunctions).Select(Function(i) -JctObj(SelectJctArray(i)).Number)).ToArray()
+        Click(OnP3)
+        ClickCommand(FORMMenus.tb_Edit_SFP_AllObjectsExcluding)
+        Assert.Equal({2, 3, -3}, Selected())
+        Click(OnP3)
+        ClickCommand(FORMMenus.tb_Edit_SFP_AllObjectsIncluding)
+        Assert.Equal({2, 3, -2, -3, -4}, Selected())
+    End Sub
+
+    ' Arrange, Set Pipe and Junction Locations to Parent in a child scenario whose J2 was dragged
+    ' by (96, 64) puts J2, and P1's end on it, back where the base scenario has them.
+    <Fact>
+    Public Sub LocationsToParentUndoAChildsMove()
+        ModelWithAChild("Child", 1)
+        Dim Start As Drawing.PointF = JctCentre(2)
+        Click(Start)
+        Drag(Start, New Drawing.PointF(Start.X + 96, Start.Y + 64))
+        Assert.InRange(JctCentre(2).X - Start.X, 95, 97)
+        ClickCommand(FORMMenus.tb_Arrange_SetLocationsToParent)
+        Assert.Equal(Start, JctCentre(2))
+        Assert.Equal(Start, PipeObj(1).GoPipe.RealLink.GetPoint(1))
+    End Sub
+
+    ' The tabs of the pane that shows a primary window.
+    Private Shared Function Pane(ByVal Window As Control) As Control
+        Do Until TypeOf Window Is DevExpress.XtraBars.Docking2010.DocumentsHost
+            Window = Window.Parent
+        Loop
+        Return Window
+    End Function
 
 End Class
