@@ -107,6 +107,7 @@ Partial Module SolveMod
                 ShowOnOwnPage(.TAB_GeneralOutput, .GRD_CostReport, "Cost_Report", "Cost Report")
             End If
         End With
+        Call ShowChokingAndHeatTransfer()
         INPUTMOD.SetGeneralToTab(3)
         INPUTMOD.SetPipeGridToTab(3)
         ' The panels shown again share the window's height, as after a resize.

@@ -75,6 +75,11 @@ Module SolveMod
         Dim DPGravity As Double
         Dim DPFittings As Double
         Dim Closed As Boolean
+        Dim Choked As Boolean 'passing its sonic flow (PipeFlow)
+        Dim Q As Double 'heat rate into the gas, Btu/sec
+        Dim HConv As Double 'interior convection coefficient, Btu/hr-ft2-R
+        Dim UTot As Double 'overall heat transfer coefficient to the ambient, Btu/hr-ft2-R of the inner wall area
+        Dim TLayer(,) As Double 'temperatures of its resistance grid at stations 1 and 2 (PipeStateInfo.TLayer), Nothing without the grid
     End Structure
 
     ''' <summary>Results of one junction in solver units (inlet and outlet side).</summary>
@@ -94,6 +99,7 @@ Module SolveMod
         Dim Speed As Double 'pump or compressor: speed, a fraction of the curve's
         Dim Power As Double 'pump or compressor: power, Btu/sec
         Dim Efficiency As Double 'pump or compressor: overall efficiency, a fraction
+        Dim Choked As Boolean 'its loss passing the sonic flow of its CdA (ChokedJctFlow)
     End Structure
 
     ''' <summary>Gravitational acceleration, ft/s2.</summary>
@@ -193,6 +199,8 @@ Module SolveMod
     Private ElemFf() As Double
     Private ElemState() As Integer 'control or relief valve state that the element's end pressures call for (ControlValveFlow, ReliefValveFlow)
     Private ElemHeld() As Integer 'relief valve: the state it is held in, 0 closed (at the start), 1 holding its set pressure, 2 fully open (ReliefValveFlow)
+    Private ElemCdA() As Double 'junction loss: its CdA for sonic choking, ft2 (JctChokeArea)
+    Private ElemChoked() As Boolean 'pipe or junction loss passing its sonic flow at its last flow (PipeFlow, ChokedJctFlow)
     Private PipeElem() As Integer
 
     Private NumLegs As Integer
@@ -218,6 +226,10 @@ Module SolveMod
         ReDim History(0)
         NumEventMessagesAllJcts = 0
         StartTime = CSng(DateAndTime.Timer)
+        ' The pipe law of the Solution Control's method: the old lumped method is the lumped
+        ' adiabatic one, a method outside 2 to 7 the length march with Mach number limits.
+        PipeMethod = If(SolutionData.SolutionMethod = 1, 6, SolutionData.SolutionMethod)
+        If PipeMethod < 2 Or PipeMethod > 7 Then PipeMethod = 5
 
         If Not IsModelDefined(Msg) Then
             SolverError = SolverErrorEnum.MODEL_NOT_DEFINED
@@ -460,6 +472,8 @@ Module SolveMod
         For i = 1 To MaxPipeIndex
             If PipeObj(i) Is Nothing Then Continue For
             Try
+                'the order of its heat transfer resistances, as its internal layers are marked now
+                PipeObj(i).UpdateHTResistanceOrder()
                 PipeObj(i).SetupInitialSolverData(SolverType)
             Catch ex As Exception
                 WriteLog(ex)
@@ -469,6 +483,16 @@ Module SolveMod
         If JctConstant Is Nothing OrElse JctConstant.GetUpperBound(0) < MaxJctIndex Then
             ReDim JctConstant(MaxJctIndex, 10)
         End If
+        ' The conductivities of the pipes' resistance grids, and the Lumped Isothermal method's
+        ' temperature (0 when none is given: each pipe keeps the temperature flowing into it).
+        Try
+            ConductivityObj.SetupObj()
+        Catch ex As Exception
+            WriteLog(ex)
+        End Try
+        With SolutionData
+            .IsothermalTemperatureDegR = If(UnitsExist(.IsothermalTemperatureUnits), ConvertTemperature(.IsothermalTemperature, .IsothermalTemperatureUnits, "deg. R"), 0)
+        End With
     End Sub
 
     ''' <summary>
@@ -728,6 +752,8 @@ Module SolveMod
         ReDim ElemFf(3 * MaxPipeIndex + 4 * MaxJctIndex + 1)
         ReDim ElemState(3 * MaxPipeIndex + 4 * MaxJctIndex + 1)
         ReDim ElemHeld(3 * MaxPipeIndex + 4 * MaxJctIndex + 1)
+        ReDim ElemCdA(3 * MaxPipeIndex + 4 * MaxJctIndex + 1)
+        ReDim ElemChoked(3 * MaxPipeIndex + 4 * MaxJctIndex + 1)
         ReDim PipeElem(MaxPipeIndex)
         NumNodes = 0
         NumElems = 0
@@ -822,6 +848,7 @@ Module SolveMod
                     ElemK(NumElems) = K
                     ElemLaw(NumElems) = IsLaw
                     ElemArea(NumElems) = Math.Min(PipeObj(InPipe).Area(diaChangeEnum.diaSolver), PipeObj(OutPipe).Area(diaChangeEnum.diaSolver))
+                    ElemCdA(NumElems) = JctChokeArea(j)
                 End If
             End If
         Next j
@@ -838,6 +865,7 @@ Module SolveMod
                 ElemK(NumElems) = JunctionLossK(j, IsLaw)
                 ElemLaw(NumElems) = IsLaw
                 ElemArea(NumElems) = JctLossArea(j)
+                ElemCdA(NumElems) = JctChokeArea(j)
             End If
             'tee or wye legs, and the legs of the pipes of a branch, assigned pressure, tank or spray with a K
             If (JctObj(j).JctType = JunctionTypeEnum.TEE_AND_WYE AndAlso JctObj(j).NumberOfPipes = 3 AndAlso JctObj(j).JTeeWye.LossType = 1) Or ((JctObj(j).JctType = JunctionTypeEnum.BRANCH Or JctObj(j).JctType = JunctionTypeEnum.PRESSURE_KNOWN Or JctObj(j).JctType = JunctionTypeEnum.TANK Or JctObj(j).JctType = JunctionTypeEnum.SPRAY) AndAlso Enumerable.Range(1, JctObj(j).NumberOfPipes).Any(Function(i) JctObj(j).SpecificJunctionType.K_In(i) > 0 Or JctObj(j).SpecificJunctionType.K_Out(i) > 0)) Then
@@ -1199,20 +1227,19 @@ Module SolveMod
 
     ''' <summary>
     ''' Mass flow (lbm/sec, positive from ElemFrom to ElemTo) through element e for the end
-    ''' pressures Pa and Pb (psia). Pipes follow isothermal compressible flow with friction,
-    ''' fittings, acceleration and the weight of the gas:
-    '''   Pa^2 - Pb^2 - 2 Pm^2 dz/(Z R T) = (G^2 Z R T / gc) (f L/D + K + 2 ln(Pup/Pdown)),  G = mdot / A
-    ''' with Z R T = Pm / rho of the fluid at the mean pressure Pm and the upstream temperature, and
-    ''' the friction factor iterated on the Reynolds number. A junction loss uses
+    ''' pressures Pa and Pb (psia). A pipe passes the flow of the Solution Control's pipe law
+    ''' (PipeFlow) from its upstream end, the end whose pressure is above the other's and the
+    ''' weight of the gas between them (Pa^2 - Pb^2 - 2 Pm rho g/gc dz, rho at the mean pressure
+    ''' Pm). A junction loss uses
     ''' dP = K G^2 / (2 rho_up gc), or its pressure drop law (LawFlow); a pump gives its flow by
     ''' PumpFlow, a control valve by ControlValveFlow and a relief valve by ReliefValveFlow from
     ''' the flow of its fully open loss (a steep line when it has none); a tee or wye leg is a
-    ''' steep line about its loss (ElemOffset).
+    ''' steep line about its loss (ElemOffset). A junction loss passes at most the sonic flow of its
+    ''' CdA (ChokedJctFlow).
     ''' </summary>
     Private Function ElementFlow(ByVal e As Integer, ByVal Pa As Double, ByVal Pb As Double, ByRef Ff As Double) As Double
-        Dim PaF, PbF, PmF, S, Den, Tup, Mdot, MdotOld, Re, Mu, D, L, Eps, A, Dz, RhoUp As Double
+        Dim PaF, PbF, PmF, S, Tup, Mdot, D, A, Dz, RhoUp As Double
         Dim Sgn As Double
-        Dim Iter As Integer
 
         A = ElemArea(e)
         If A <= 0 Then Return 0
@@ -1236,15 +1263,13 @@ Module SolveMod
                 RhoUp = FluidDensity(PbF / 144, Tup)
                 Mdot = -A * Math.Sqrt(2 * RhoUp * GC * (PbF - PaF) / ElemK(e))
             End If
-            If ElemKind(e) = 4 Then Return ControlValveFlow(e, Pa, Pb, Mdot)
-            If ElemKind(e) = 5 Then Return ReliefValveFlow(e, Pa, Pb, Mdot)
-            Return Mdot
+            If ElemKind(e) = 4 Then Mdot = ControlValveFlow(e, Pa, Pb, Mdot)
+            If ElemKind(e) = 5 Then Mdot = ReliefValveFlow(e, Pa, Pb, Mdot)
+            Return ChokedJctFlow(e, Pa, Pb, Mdot)
         End If
 
         With PipeObj(ElemObj(e))
             D = .IDFeet(diaChangeEnum.diaSolver)
-            L = .LengthTotalFeet
-            Eps = .eps(diaChangeEnum.diaSolver)
             Dz = .PipeElevationFeet(2) - .PipeElevationFeet(1)
         End With
         If D <= 0 Then Return 0
@@ -1255,31 +1280,13 @@ Module SolveMod
         Else
             Tup = NodeT(ElemTo(e))
         End If
-        S = PaF * PaF - PbF * PbF - 2 * PmF * Dz * FluidDensity(PmF / 144, Tup)
+        S = PaF * PaF - PbF * PbF - 2 * PmF * Dz * FluidDensity(PmF / 144, Tup) * G / GC
         Sgn = Math.Sign(S)
         If Sgn = 0 Then
             Return 0
         End If
-        Mu = GasViscosity(Tup, PmF / 144)
-
-        If Ff <= 0 Then Ff = 0.02
-        Mdot = 0
-        For Iter = 1 To 50
-            Den = Ff * L / D + ElemK(e)
-            If Sgn > 0 Then
-                Den += 2 * Math.Log(PaF / PbF)
-            Else
-                Den += 2 * Math.Log(PbF / PaF)
-            End If
-            If Den < 0.000001 Then Den = 0.000001
-            MdotOld = Mdot
-            Mdot = A * Math.Sqrt(Math.Abs(S) * GC * FluidDensity(PmF / 144, Tup) / (PmF * Den))
-            Re = Mdot * D / (A * Mu)
-            Ff = FrictionFactor(Re, Eps / D)
-            If Iter > 1 AndAlso Math.Abs(Mdot - MdotOld) <= 0.0000000001 + 0.00000001 * Mdot Then Exit For
-        Next Iter
-
-        Return Sgn * Mdot
+        If Sgn > 0 Then Return PipeFlow(ElemObj(e), PaF / 144, NodeT(ElemFrom(e)), PbF / 144, False, Math.Abs(ElemMdot(e)), ElemChoked(e))
+        Return -PipeFlow(ElemObj(e), PbF / 144, NodeT(ElemTo(e)), PaF / 144, True, Math.Abs(ElemMdot(e)), ElemChoked(e))
     End Function
 
     ''' <summary>
@@ -1671,6 +1678,13 @@ Module SolveMod
     ''' is larger), is within the flow tolerance (SolutionData), and every control and relief valve
     ''' is in the state that the converged pressures call for (ElemState; else it goes on in that
     ''' state).
+    ''' The Solution Control's tolerances decide it: by each tolerance's type (absolute, relative,
+    ''' either or both) the largest pressure change, node imbalance (an absolute flow tolerance in
+    ''' volume flow units at each node's density) and change of a node's stagnation temperature
+    ''' (absolute as the enthalpy change cp dT) within the absolute and relative tolerances. With
+    ''' fixed relaxation the pressure step is relaxed by the pressure relaxation and the flows move
+    ''' by the flow relaxation of their change; the pressures and temperatures stay within the
+    ''' limits given. The march methods, asked to, start from the Lumped Adiabatic solution.
     ''' </summary>
     Private Sub SolveNetwork(ByVal ShowProgress As Boolean)
         Dim NumEqn, i, n, e, Iter, MaxIter As Integer
@@ -1682,6 +1696,17 @@ Module SolveMod
         Dim NodeThru() As Double
         Dim MaxRelDPNode, MaxRelResNode As Integer
         Dim StateChanged As Boolean
+        Dim AbsTolP, AbsTolF, AbsTolH, RelTolT, FlowRelax, MaxAbsDP, MaxAbsRes, MaxAbsDT, MaxRelDT As Double
+        Dim FlowVol As Boolean
+        Dim TBefore() As Double
+
+        If SolutionData.UseLumpedMethodToInitialize And PipeMethod <= 5 Then
+            i = PipeMethod
+            PipeMethod = 6
+            Call SolveNetwork(ShowProgress)
+            PipeMethod = i
+            If SolverError <> SolverErrorEnum.NO_ERRORS Then Exit Sub
+        End If
 
         NumEqn = 0
         For n = 1 To NumNodes
@@ -1699,8 +1724,22 @@ Module SolveMod
         If RelTolF <= 0 Then RelTolF = 0.00001
         MaxIter = SolutionData.MaxIterations
         If MaxIter <= 0 Then MaxIter = 500
-        Relax = SolutionData.PressureRelaxation
+        Relax = If(SolutionData.RelaxationType = 1, SolutionData.PressureRelaxation, 1)
         If Relax <= 0 Or Relax > 1 Then Relax = 1
+        FlowRelax = If(SolutionData.RelaxationType = 1, SolutionData.FlowRelaxation, 1)
+        If FlowRelax <= 0 Or FlowRelax > 1 Then FlowRelax = 1
+        RelTolT = SolutionData.RelTemperatureEnthalpy
+        If RelTolT <= 0 Then RelTolT = 0.00001
+        With SolutionData
+            If UnitsExist(.PressureUnits) Then AbsTolP = ConvertPressure(.AbsPressure, .PressureUnits, "psia", -1)
+            FlowVol = IsUnitsInFamily(VOLFLOWRATE_UNITS, .FlowUnits)
+            If FlowVol Then AbsTolF = .AbsFlow * Convert_To_CFS(.FlowUnits) Else If IsUnitsInFamily(MASSFLOWRATE_UNITS, .FlowUnits) Then AbsTolF = .AbsFlow * Convert_To_lbm_s(.FlowUnits)
+            If IsUnitsInFamily(ENTHALPY_UNITS, .TemperatureEnthalpyUnits) Then AbsTolH = .AbsTemperatureEnthalpy / Convert_From_Btu_p_lbm(.TemperatureEnthalpyUnits)
+            PLimLo = If(.MinPressureLimit > -10000 And UnitsExist(.MaxMinPressureLimitUnits), ConvertPressure(.MinPressureLimit, .MaxMinPressureLimitUnits, "psia", -1), 0)
+            PLimHi = If(.MaxPressureLimit > -10000 And UnitsExist(.MaxMinPressureLimitUnits), ConvertPressure(.MaxPressureLimit, .MaxMinPressureLimitUnits, "psia", -1), Double.MaxValue)
+            TLimLo = If(.MinTemperatureLimit > -10000 And UnitsExist(.MaxMinTemperatureLimitUnits), ConvertTemperature(.MinTemperatureLimit, .MaxMinTemperatureLimitUnits, "deg. R"), 0)
+            TLimHi = If(.MaxTemperatureLimit > -10000 And UnitsExist(.MaxMinTemperatureLimitUnits), ConvertTemperature(.MaxTemperatureLimit, .MaxMinTemperatureLimitUnits, "deg. R"), Double.MaxValue)
+        End With
 
         For Iter = 1 To MaxIter
             SolverIterations = Iter
@@ -1708,9 +1747,17 @@ Module SolveMod
             'element flows at the current pressures, the tee and wye losses from the last flows
             Call UpdateTeeLosses()
             For e = 1 To NumElems
-                ElemMdot(e) = ElementFlow(e, NodeP(ElemFrom(e)), NodeP(ElemTo(e)), ElemFf(e))
+                ElemMdot(e) += FlowRelax * (ElementFlow(e, NodeP(ElemFrom(e)), NodeP(ElemTo(e)), ElemFf(e)) - ElemMdot(e))
             Next e
+            TBefore = CType(NodeT.Clone(), Double())
             Call BalanceEnergy()
+            MaxAbsDT = 0 : MaxRelDT = 0
+            For n = 1 To NumNodes
+                If NodeEqn(n) > 0 Then
+                    MaxAbsDT = Math.Max(MaxAbsDT, Math.Abs(NodeT(n) - TBefore(n)))
+                    MaxRelDT = Math.Max(MaxRelDT, Math.Abs(NodeT(n) - TBefore(n)) / NodeT(n))
+                End If
+            Next n
 
             ReDim Res(NumEqn)
             ReDim NodeThru(NumNodes)
@@ -1747,8 +1794,10 @@ Module SolveMod
             'convergence of the flow balance
             MaxRelRes = 0
             MaxRelResNode = 0
+            MaxAbsRes = 0
             For n = 1 To NumNodes
                 If NodeEqn(n) > 0 Then
+                    MaxAbsRes = Math.Max(MaxAbsRes, Math.Abs(Res(NodeEqn(n))) / If(FlowVol, FluidDensity(NodeP(n), NodeT(n)), 1))
                     Scale = NodeThru(n) / 2
                     'ElementFlow finds flows to 1E-10 lbm/sec: a smaller imbalance (a dead end) is converged
                     If Scale < 0.0000000001 / RelTolF Then Scale = 0.0000000001 / RelTolF
@@ -1762,6 +1811,7 @@ Module SolveMod
             'Newton step J dP = -Res
             MaxRelDP = 0
             MaxRelDPNode = 0
+            MaxAbsDP = 0
             If NumEqn > 0 Then
                 For i = 1 To NumEqn
                     dP(i) = -Res(i)
@@ -1807,7 +1857,8 @@ Module SolveMod
                             MaxRelDP = Math.Abs(Change) / NodeP(n)
                             MaxRelDPNode = n
                         End If
-                        NodeP(n) += Change
+                        MaxAbsDP = Math.Max(MaxAbsDP, Math.Abs(Change))
+                        NodeP(n) = Math.Min(Math.Max(NodeP(n) + Change, PLimLo), PLimHi)
                     End If
                 Next n
             End If
@@ -1827,7 +1878,7 @@ Module SolveMod
                 Exit Sub
             End If
 
-            If MaxRelDP <= RelTolP And MaxRelRes <= RelTolF And Iter > 1 Then
+            If WithinTolerance(SolutionData.PressureType, MaxAbsDP, AbsTolP, MaxRelDP, RelTolP) And WithinTolerance(SolutionData.FlowType, MaxAbsRes, AbsTolF, MaxRelRes, RelTolF) And WithinTolerance(SolutionData.TemperatureEnthalpyType, MaxAbsDT * GasCp(), AbsTolH, MaxRelDT, RelTolT) And Iter > 1 Then
                 'final flows and temperatures at the converged pressures
                 For e = 1 To NumElems
                     ElemMdot(e) = ElementFlow(e, NodeP(ElemFrom(e)), NodeP(ElemTo(e)), ElemFf(e))
@@ -1854,12 +1905,29 @@ Module SolveMod
         SolverError = SolverErrorEnum.NOT_CONVERGED
     End Sub
 
+    Private PLimLo, PLimHi, TLimLo, TLimHi As Double 'the Solution Control's pressure (psia) and temperature (deg. R) limits
+
+    ''' <summary>
+    ''' True when a change whose largest absolute size is AbsChange and largest relative size
+    ''' RelChange is within the tolerance of type ToleranceType (SolutionData: 0 absolute, 1
+    ''' relative, 2 either, 3 both) of AbsTol and RelTol.
+    ''' </summary>
+    Private Function WithinTolerance(ByVal ToleranceType As Integer, ByVal AbsChange As Double, ByVal AbsTol As Double, ByVal RelChange As Double, ByVal RelTol As Double) As Boolean
+        Select Case ToleranceType
+            Case 0 : Return AbsChange <= AbsTol
+            Case 2 : Return AbsChange <= AbsTol Or RelChange <= RelTol
+            Case 3 : Return AbsChange <= AbsTol And RelChange <= RelTol
+        End Select
+        Return RelChange <= RelTol
+    End Function
+
     Private HeatTIn() As Double 'deg R, stagnation, by junction (BalanceEnergy)
 
     ''' <summary>
-    ''' Energy balance with adiabatic pipes: the stagnation temperature of a free node is the
-    ''' flow-weighted mean of the stagnation temperatures of all streams entering it, a stream
-    ''' through a pump or compressor raised by its compression (CompressorTempRise); the node
+    ''' Energy balance: the stagnation temperature of a free node is the flow-weighted mean of the
+    ''' stagnation temperatures of all streams entering it, a pipe's at its outlet with its heat
+    ''' (ElemOutletT), a stream through a pump or compressor raised by its compression
+    ''' (CompressorTempRise), within the Solution Control's temperature limits; the node
     ''' downstream of a heat exchanger (its own node, or the outlet of its loss element) takes its
     ''' heat (HeatExchangerOutletT), and HeatTIn keeps the temperature flowing into that heat.
     ''' Repeated until the temperatures settle (a node's inflow may come from another free node).
@@ -1893,10 +1961,10 @@ Module SolveMod
             For e = 1 To NumElems
                 If ElemMdot(e) > 0 Then
                     SumM(ElemTo(e)) += ElemMdot(e)
-                    SumMT(ElemTo(e)) += ElemMdot(e) * (NodeT(ElemFrom(e)) + If(ElemKind(e) = 3, CompressorTempRise(ElemObj(e), ElemMdot(e), ElemFrom(e), ElemTo(e)), 0))
+                    SumMT(ElemTo(e)) += ElemMdot(e) * (ElemOutletT(e, ElemFrom(e)) + If(ElemKind(e) = 3, CompressorTempRise(ElemObj(e), ElemMdot(e), ElemFrom(e), ElemTo(e)), 0))
                 ElseIf ElemMdot(e) < 0 Then
                     SumM(ElemFrom(e)) -= ElemMdot(e)
-                    SumMT(ElemFrom(e)) -= ElemMdot(e) * NodeT(ElemTo(e))
+                    SumMT(ElemFrom(e)) -= ElemMdot(e) * ElemOutletT(e, ElemTo(e))
                 End If
             Next e
             MaxChange = 0
@@ -1907,6 +1975,7 @@ Module SolveMod
                         HeatTIn(HeatJct(n)) = NewT
                         NewT = HeatExchangerOutletT(HeatJct(n), NewT, SumM(n), n)
                     End If
+                    NewT = Math.Min(Math.Max(NewT, TLimLo), TLimHi)
                     MaxChange = Math.Max(MaxChange, Math.Abs(NewT - NodeT(n)))
                     NodeT(n) = NewT
                 End If
@@ -2095,6 +2164,34 @@ Module SolveMod
                 Dim A As Double = PipeObj(p).Area(diaChangeEnum.diaSolver)
                 Call StaticState(.Mdot, A, .PStag1, .TStag1, .PStatic1, .TStatic1, .Rho1, .Vel1, .Mach1, .Sonic1)
                 Call StaticState(.Mdot, A, .PStag2, .TStag2, .PStatic2, .TStatic2, .Rho2, .Vel2, .Mach2, .Sonic2)
+                'with flow, the pipe's solution from its inlet end (PipeState): the static states of its
+                'ends, its outlet's stagnation state (a choked pipe's at its sonic exit) and its heat
+                Dim S As PipeStateInfo
+                If .Mdot <> 0 AndAlso PipeState(p, Math.Abs(.Mdot), If(.Mdot > 0, .PStag1, .PStag2), .TStag1, .Mdot < 0, S, True) Then
+                    .Choked = ElemChoked(e)
+                    .Ff = S.Ff
+                    .Q = S.Q
+                    .HConv = S.HConv
+                    .UTot = S.UTot
+                    .TLayer = S.TLayer
+                    If .Mdot > 0 Then
+                        .PStag2 = S.P0Out
+                        .TStag2 = S.T0Out
+                        Call EndState(.Mdot, S.PIn, S.TIn, S.MIn, .PStatic1, .TStatic1, .Rho1, .Vel1, .Mach1, .Sonic1)
+                        Call EndState(.Mdot, S.POut, S.TOut, S.MOut, .PStatic2, .TStatic2, .Rho2, .Vel2, .Mach2, .Sonic2)
+                    Else
+                        .PStag1 = S.P0Out
+                        .TStag2 = .TStag1
+                        .TStag1 = S.T0Out
+                        Call EndState(.Mdot, S.POut, S.TOut, S.MOut, .PStatic1, .TStatic1, .Rho1, .Vel1, .Mach1, .Sonic1)
+                        Call EndState(.Mdot, S.PIn, S.TIn, S.MIn, .PStatic2, .TStatic2, .Rho2, .Vel2, .Mach2, .Sonic2)
+                        For i As Integer = 0 To If(.TLayer Is Nothing, -1, 6)
+                            Dim T1 As Double = .TLayer(i, 1)
+                            .TLayer(i, 1) = .TLayer(i, 2)
+                            .TLayer(i, 2) = T1
+                        Next i
+                    End If
+                End If
                 .Mu = GasViscosity(.TStag1, (.PStag1 + .PStag2) / 2)
                 Dim D As Double = PipeObj(p).IDFeet(diaChangeEnum.diaSolver)
                 If A > 0 And .Mu > 0 Then .Re = Math.Abs(.Mdot) * D / (A * .Mu)
@@ -2110,6 +2207,7 @@ Module SolveMod
 
             With PipeObj(p)
                 .OutputFlowPipe = PipeResults(p).Mdot
+                .ChokeStatus = If(PipeResults(p).Choked, ChokeParams.CHOKED_REGULAR, ChokeParams.UNCHOKED)
                 ' One computation section: its two stations are the pipe's ends.
                 .NumCompSections = 1
                 .OutputPressureStag(1) = PipeResults(p).PStag1
@@ -2206,6 +2304,10 @@ Module SolveMod
             End With
         Next j
 
+        For e = 1 To NumElems
+            If ElemKind(e) >= 2 And ElemKind(e) <= 5 AndAlso ElemChoked(e) Then JctResults(ElemObj(e)).Choked = True
+        Next e
+
         Call DetermineLegStatus(True)
     End Sub
 
@@ -2258,7 +2360,8 @@ Module SolveMod
     ''' <summary>
     ''' Static state at a pipe end from the stagnation state and the mass flow, by the perfect-gas
     ''' relations T0/T = 1 + (gamma-1)/2 M^2, P0/P = (T0/T)^(gamma/(gamma-1)), with the fluid's
-    ''' density at the static state and the sonic speed sqrt(gamma P/rho gc).
+    ''' density at the static state and the sonic speed sqrt(gamma P/rho gc); more flow than the
+    ''' stagnation state passes gets the sonic state (Mach 1 at the sonic speed).
     ''' </summary>
     Private Sub StaticState(ByVal Mdot As Double, ByVal A As Double, ByVal P0 As Double, ByVal T0 As Double, ByRef P As Double, ByRef T As Double, ByRef Rho As Double, ByRef V As Double, ByRef Mach As Double, ByRef Sonic As Double)
         Dim i As Integer
@@ -2275,7 +2378,8 @@ Module SolveMod
             If A > 0 And Rho > 0 Then V = Math.Abs(Mdot) / (Rho * A) Else V = 0
             Sonic = Math.Sqrt(FluidGamma * P * 144 / Rho * GC)
             Dim NewMach As Double = V / Sonic
-            If NewMach > 1 Then NewMach = 1
+            'more flow than the stagnation state passes: the sonic state
+            If NewMach > 1 Then NewMach = 1 : V = Sonic
             If Math.Abs(NewMach - Mach) < 0.0000001 Then
                 Mach = NewMach
                 Exit For

@@ -75,6 +75,10 @@ Friend Module PipeNet
         SystemData.ProjectFluid(1) = New CFluid
         SystemData.ProjectFluid(1).FluidName = "air"
         SystemData.NumberOfProjectFluids = 1
+        ' The tests' hand values are the isothermal law's at each pipe's inlet temperature: Lumped
+        ' Isothermal, as the Solution Control's OK leaves it with no temperature given.
+        SolutionData.SolutionMethod = 7
+        SolutionData.IsothermalTemperatureUnits = "None"
         ' What the system properties and property windows' OK buttons leave: the checklist updated.
         SetModelStatus(False, True, False)
         ModelSavedFlag = False

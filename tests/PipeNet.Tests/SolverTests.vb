@@ -5,7 +5,9 @@
 '   P1^2 - P2^2 = (mdot/A)^2 R T / gc (f L/D + 2 ln(P1/P2)),  f by Colebrook at Re = mdot D/(A mu),
 ' and a junction loss dP = K (mdot/A)^2 / (2 rho1 gc) at the density of its inlet, 20 psia at the inlet
 ' and 14.7 psia at the outlet unless said otherwise; the pipes and junction were solved together
-' (bisection on the junction pressure). With no junction loss the flow is 0.12328 lbm/s.
+' (bisection on the junction pressure). With no junction loss the flow is 0.12328 lbm/s. The models
+' are set to that law, Lumped Isothermal with no temperature given (each pipe at its inlet's).
+' The steady solver's solution methods and sonic choking (at the end) have their own hand values.
 Public Class SolverTests
     Implements IDisposable
 
@@ -53,6 +55,8 @@ Public Class SolverTests
         SystemData.ProjectFluid(1) = New CFluid
         SystemData.ProjectFluid(1).FluidName = "air"
         SystemData.NumberOfProjectFluids = 1
+        SolutionData.SolutionMethod = 7
+        SolutionData.IsothermalTemperatureUnits = "None"
         SetModelStatus(False, True, False)
         Return JctIndexFromTag(2)
     End Function
@@ -585,6 +589,115 @@ Public Class SolverTests
         Assert.Equal("68", Row(Header.IndexOf("Temperature")))
         Assert.Equal("14.7", Row(Header.IndexOf("Elevation")))
         Assert.Equal("15.20", Row(Header.IndexOf("Initial Pressure")))
+    End Sub
+
+    ' The Solution Control window from its menu command; Act sets its entries and presses OK
+    ' (after a run, OK to the question whether to clear the results, with ClearsResults).
+    Private Shared Sub SetSolutionControl(ByVal Act As Action(Of SolutionControlForm), Optional ByVal ClearsResults As Boolean = False)
+        Dialogs.Answer(Of SolutionControlForm)(Act)
+        If ClearsResults Then Dialogs.Answer(Of GeneralOptionsForm)(Sub(f) f.BTN_OK.PerformClick())
+        FORMMDI.MNU_AnalysisSolution()
+    End Sub
+
+    ' The window of pipe 1 from the workspace; Act fills it and presses OK.
+    Private Shared Sub SetPipeInWindow(ByVal Act As Action(Of PipeForm))
+        Dialogs.Answer(Of PipeForm)(Act)
+        FORMWorkspace.WorkspacePipeIndex = 1
+        OpenSpecWindow()
+        Assert.Empty(Dialogs.Messages)
+    End Sub
+
+    ' Solution methods, one 10 ft pipe of 0.05 ft (A = 0.0019635 ft2) from 19 psia at 70 deg. F
+    ' (529.67 R) to 14.7 psia, air (R = 53.353 ft-lbf/lbm-R, k = 1.4). Length March, adiabatic:
+    ' Fanno flow, f L/D = F(M1) - F(M2) with F(M) = (1 - M^2)/(k M^2) + (k + 1)/(2k) ln((k + 1) M^2 /
+    ' (2 + (k - 1) M^2)), M1 from mdot = P0 A M1 sqrt(k gc/(R T0)) psi1^-3 (psi = 1 + 0.2 M^2), the
+    ' exit's P2 = P1 (M1/M2) (psi1/psi2)^0.5 and P2 psi2^3.5 = 14.7 psia: mdot = 0.058042 lbm/s (M1
+    ' 0.28392, M2 0.38117, f 0.017252 at Re 122450). Lumped Isothermal at 200 deg. F (659.67 R), the
+    ' isothermal law P1^2 - P2^2 = (mdot/A)^2 R T/gc (f L/D + 2 ln(P1/P2)): 0.050197 lbm/s (f
+    ' 0.018449 at Re 88690), the gas leaving at 659.67 R.
+    <Fact>
+    Public Sub LengthMarchGivesFannoFlowAndLumpedIsothermalTheIsothermalLaw()
+        BuildTwoPressureModel(19, 70, 10, 0.05)
+        SetSolutionControl(Sub(f)
+                               f.OPT_SolutionMethod_LengthMarch.Checked = True
+                               f.BTN_OK.PerformClick()
+                           End Sub)
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(PipeResults(1).Mdot, 0.058042 * 0.999, 0.058042 * 1.001)
+
+        SetSolutionControl(Sub(f)
+                               f.OPT_SolutionMethod_LumpedIsothermal.Checked = True
+                               f.TXT_IsothermalTemperature.Text = "200"
+                               Change_ComboBox_ListIndex(f.CMB_IsothermalTemperatureUnits, "deg. F", False, False, False)
+                               f.BTN_OK.PerformClick()
+                           End Sub, True)
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(PipeResults(1).Mdot, 0.050197 * 0.999, 0.050197 * 1.001)
+        Assert.InRange(PipeResults(1).TStag2, 659.66, 659.68)
+        Assert.Empty(Dialogs.Messages)
+    End Sub
+
+    ' A choked pipe: 10 ft of 0.05 ft, relative roughness 0.01, from 100 psia at 70 deg. F, by the
+    ' default Length March with Mach Number Limits. Fanno flow chokes it when f L/D = F(M1): M1 =
+    ' 0.26116, mdot = 0.28307 lbm/s (f 0.038006 at Re 596060), its exit at Mach 1 and P* = P1 M1
+    ' (psi1/1.2)^0.5 = 22.891 psia static (P0* 43.331 psia): 30 or 5 psia beyond it pass that flow.
+    <Fact>
+    Public Sub ChokedPipePassesItsSonicFlowWhateverTheBackPressure()
+        BuildTwoPressureModel(100, 70, 10, 0.05)
+        SetPipeInWindow(Sub(f)
+                            f.CMB_FrictionType.SelectedIndex = f.CMB_FrictionType.AFTListGetIndex(1)
+                            f.TXT_Friction.Text = "0.01"
+                            f.BTN_OK.PerformClick()
+                        End Sub)
+        SetSolutionControl(Sub(f)
+                               f.OPT_SolutionMethod_LengthMachLimits.Checked = True
+                               f.BTN_OK.PerformClick()
+                           End Sub)
+
+        For Each Back As Single In {30, 5}
+            JctObj(JctIndexFromTag(2)).JPresKnown.Pressure = Back
+            FORMMDI.MNU_AnalysisRun()
+
+            Assert.True(SolverConverged, SolverMessage)
+            Assert.InRange(PipeResults(1).Mdot, 0.28307 * 0.999, 0.28307 * 1.001)
+            Assert.InRange(PipeResults(1).Mach2, 0.9999, 1.0001)
+            Assert.InRange(PipeResults(1).PStatic2, 22.891 - 0.02, 22.891 + 0.02)
+            Assert.InRange(PipeResults(1).Vel2, PipeResults(1).Sonic2 - 0.1, PipeResults(1).Sonic2 + 0.1)
+            Assert.Equal(ChokeParams.CHOKED_REGULAR, PipeObj(1).ChokeStatus)
+            Assert.Contains("P1", FORMOutput.LST_SonicChoking.Items(0).ToString())
+            Assert.Contains(FORMOutput.LST_GeneralWarnings.Items.Cast(Of Object), Function(w) w.ToString().Contains("Sonic choking"))
+        Next
+    End Sub
+
+    ' A bend of K 0.5 with a CdA (for sonic choking) of 0.15 in2, J1 at 100 psia: it passes at most
+    ' the sonic flow of its CdA from its inlet's stagnation pressure P0, mdot* = CdA P0 sqrt(k gc /
+    ' (R T0)) (2/2.4)^3 = 0.023148 CdA P0 (psf), where pipe 1's isothermal law at that flow gives
+    ' P0 = 97.205 psia: 0.33752 lbm/s (its K alone would pass more), with 14.7 or 10 psia beyond.
+    <Fact>
+    Public Sub BendCdAChokesItsFlow()
+        Dim j As Integer = BuildJunctionModel(JunctionTypeEnum.ELBOW, 1)
+        JctObj(JctIndexFromTag(1)).JPresKnown.Pressure = 100
+        SetInWindow(Of ElbowForm)(j, Sub(f)
+                                         f.OPT_Type_User.Checked = True
+                                         f.TXT_Loss.Text = "0.5"
+                                         f.TXT_RestrictedArea.Text = "0.15"
+                                         f.CMB_RestrictedAreaUnits.Text = "inches2"
+                                         f.BTN_OK.PerformClick()
+                                     End Sub)
+
+        For Each Back As Single In {14.7, 10}
+            JctObj(JctIndexFromTag(3)).JPresKnown.Pressure = Back
+            FORMMDI.MNU_AnalysisRun()
+
+            Assert.True(SolverConverged, SolverMessage)
+            Assert.InRange(PipeResults(1).Mdot, 0.33752 * 0.999, 0.33752 * 1.001)
+            Assert.InRange(JctResults(j).PStagIn, 97.205 - 0.01, 97.205 + 0.01)
+            Assert.True(JctResults(j).Choked)
+        Next
     End Sub
 
 End Class
