@@ -245,24 +245,41 @@ Partial Module Optimization
     ''' <summary>
     ''' Fills Values(PipeIndex) for every pipe with the heat transfer output ParamID
     ''' (PipeHTOutputEnum), in Units, or in solver units when Units is "". The solution gives the
-    ''' fluid's static and stagnation temperatures at the pipe's ends; the wall, insulation and
-    ''' ambient temperatures are not solved for, so they get the N/A flag.
+    ''' fluid's static and stagnation temperatures at the pipe's ends, the ambient temperature and
+    ''' the temperatures of its resistance grid (PipeResults' TLayer): the inner wall, and the outer
+    ''' surface of the pipe wall (resistance 2) and of each insulation layer (3 to 5), whose inner
+    ''' surface is the outer surface of the layer inside it; a pipe without the grid gets the N/A
+    ''' flag for these.
     ''' </summary>
     Public Sub GetPipeHTOutputVars(ByRef Values() As Double, ByVal ParamID As Integer, Optional ByVal Units As String = "", Optional ByVal Index As Integer = -1)
-        Dim OutParam As Integer
+        Dim OutParam, r, i As Integer
         Select Case ParamID
             Case PipeHTOutputEnum.pipehtoutTFluidInlet : OutParam = PipeOutputParameters.OUT_PIPE_T_IN
             Case PipeHTOutputEnum.pipehtoutTFluidOutlet : OutParam = PipeOutputParameters.OUT_PIPE_T_OUT
             Case PipeHTOutputEnum.pipehtoutToFluidInlet : OutParam = PipeOutputParameters.OUT_PIPE_TO_IN
             Case PipeHTOutputEnum.pipehtoutToFluidOutlet : OutParam = PipeOutputParameters.OUT_PIPE_TO_OUT
+            Case PipeHTOutputEnum.pipehtoutTInWallInlet : OutParam = PipeOutputParameters.OUT_PIPE_TWALL_IN
+            Case PipeHTOutputEnum.pipehtoutTInWallOutlet : OutParam = PipeOutputParameters.OUT_PIPE_TWALL_OUT
+            Case PipeHTOutputEnum.pipehtoutTAmbient : OutParam = PipeOutputParameters.OUT_PIPE_TAMB
             Case Else : OutParam = 0
         End Select
         If OutParam > 0 Then
             GetPipeOutputVars(Values, OutParam, Units, Index, False, Units <> "")
         Else
             If Values Is Nothing OrElse Values.GetUpperBound(0) < MaxPipeIndex Then ReDim Preserve Values(MaxPipeIndex)
+            'the resistance whose outer surface it is (an inner surface: the layer's place less one)
+            Select Case ParamID
+                Case 4 To 7 : r = ParamID - 2
+                Case 10 To 13 : r = ParamID - 8
+                Case 15 To 17 : r = ParamID - 12
+                Case 18 To 20 : r = ParamID - 15
+            End Select
             For p As Integer = 1 To MaxPipeIndex
                 Values(p) = GetSpecialOutputFlags(3, False)
+                If r = 0 OrElse PipeObj(p) Is Nothing OrElse p > PipeResults.GetUpperBound(0) OrElse PipeResults(p).TLayer Is Nothing Then Continue For
+                i = Enumerable.Range(1, 5).First(Function(k) PipeObj(p).HTResistanceOrder(k) = r) - If(ParamID >= 15, 1, 0)
+                Values(p) = PipeResults(p).TLayer(i, If((ParamID >= 8 And ParamID <= 13) Or ParamID >= 18, 2, 1))
+                If Units <> "" Then Values(p) = ConvertTemperature(CSng(Values(p)), "", Units)
             Next p
         End If
     End Sub

@@ -24,6 +24,8 @@ Partial Module SolveMod
         kPressureGradient
         kHeatRate
         kFraction
+        kHeatFlux
+        kConvection
     End Enum
 
     ''' <summary>
@@ -65,6 +67,10 @@ Partial Module SolveMod
                 F = Convert_To_Btu_p_s(Units)
             Case ValueKindEnum.kFraction
                 F = Convert_To_Decimal(Units)
+            Case ValueKindEnum.kHeatFlux
+                F = Convert_To_Btu_p_s_ft2(Units)
+            Case ValueKindEnum.kConvection
+                F = Convert_To_Btu_p_hr_ft2_R(Units)
             Case Else
                 Return Value
         End Select
@@ -156,6 +162,25 @@ Partial Module SolveMod
                 Case PipeOutputParameters.OUT_PIPE_PAMBIENT_IN : Kind = ValueKindEnum.kPressure : Return GetPAmbientAt(PressureAmbientLocationEnum.UseElevation, 0, 0, CSng(z1), 0)
                 Case PipeOutputParameters.OUT_PIPE_PAMBIENT_OUT : Kind = ValueKindEnum.kPressure : Return GetPAmbientAt(PressureAmbientLocationEnum.UseElevation, 0, 0, CSng(z2), 0)
                 Case PipeOutputParameters.OUT_PIPE_SOLUTION_STATUS, PipeOutputParameters.OUT_PIPE_SPECIAL_COND : Return PipeObj(p).SpecialConditionSolver
+                'heat transfer: the heat into the gas (its flux on the inner wall area), the coefficients and the
+                'temperatures of the resistance grid (the inner wall, the outer-most surface; N/A without the grid)
+                Case PipeOutputParameters.OUT_PIPE_QRATE : Kind = ValueKindEnum.kHeatRate : Return .Q
+                Case PipeOutputParameters.OUT_PIPE_QFLUX : Kind = ValueKindEnum.kHeatFlux : Return SafeDiv(.Q, Math.PI * PipeObj(p).IDFeet(diaChangeEnum.diaSolver) * L)
+                Case PipeOutputParameters.OUT_PIPE_HTAREA : Kind = ValueKindEnum.kArea : Return Math.PI * PipeObj(p).IDFeet(diaChangeEnum.diaSolver) * L
+                Case PipeOutputParameters.OUT_PIPE_HCONV_INT : Kind = ValueKindEnum.kConvection : Return .HConv
+                Case PipeOutputParameters.OUT_PIPE_U_TOT : Kind = ValueKindEnum.kConvection : Return .UTot
+                Case PipeOutputParameters.OUT_PIPE_TAMB
+                    If PipeObj(p).AmbientTemperatureDegR <= 0 Then Return GetSpecialOutputFlags(3)
+                    Kind = ValueKindEnum.kTemperature : Return PipeObj(p).AmbientTemperatureDegR
+                Case PipeOutputParameters.OUT_PIPE_TWALL_IN, PipeOutputParameters.OUT_PIPE_TWALL_OUT, PipeOutputParameters.OUT_PIPE_TWALL_AVG, PipeOutputParameters.OUT_PIPE_TOUTERSURF_IN, PipeOutputParameters.OUT_PIPE_TOUTERSURF_OUT, PipeOutputParameters.OUT_PIPE_TOUTERSURF_AVG
+                    If .TLayer Is Nothing Then Return GetSpecialOutputFlags(3)
+                    Dim i As Integer = If(ParamID <= PipeOutputParameters.OUT_PIPE_TWALL_AVG, 1, 5)
+                    Kind = ValueKindEnum.kTemperature
+                    Select Case ParamID
+                        Case PipeOutputParameters.OUT_PIPE_TWALL_IN, PipeOutputParameters.OUT_PIPE_TOUTERSURF_IN : Return .TLayer(i, 1)
+                        Case PipeOutputParameters.OUT_PIPE_TWALL_OUT, PipeOutputParameters.OUT_PIPE_TOUTERSURF_OUT : Return .TLayer(i, 2)
+                    End Select
+                    Return (.TLayer(i, 1) + .TLayer(i, 2)) / 2
                 Case Else
                     Return 0
             End Select

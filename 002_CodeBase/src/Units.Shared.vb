@@ -91,7 +91,7 @@ Partial Module Units
 
     Friend Sub Load_HeatRate_Units(ByVal Combo As System.Windows.Forms.Control)
 
-        LoadUnitsInControl(Combo, 29)
+        LoadUnitsInControl(Combo, HEATRATE_UNITS)
 
     End Sub
 

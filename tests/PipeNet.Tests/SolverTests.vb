@@ -7,7 +7,8 @@
 ' and 14.7 psia at the outlet unless said otherwise; the pipes and junction were solved together
 ' (bisection on the junction pressure). With no junction loss the flow is 0.12328 lbm/s. The models
 ' are set to that law, Lumped Isothermal with no temperature given (each pipe at its inlet's).
-' The steady solver's solution methods and sonic choking (at the end) have their own hand values.
+' The steady solver's solution methods, sonic choking and pipe heat transfer (at the end) have
+' their own hand values.
 Public Class SolverTests
     Implements IDisposable
 
@@ -698,6 +699,118 @@ Public Class SolverTests
             Assert.InRange(JctResults(j).PStagIn, 97.205 - 0.01, 97.205 + 0.01)
             Assert.True(JctResults(j).Choked)
         Next
+    End Sub
+
+    ' One pipe of 250 ft x 0.1 ft from 42 psia at 150 deg. F to 37 psia, its window filled by Act,
+    ' run by the default Length March with Mach Number Limits set in the Solution Control.
+    Private Shared Sub RunHeatTransferPipe(ByVal Act As Action(Of PipeForm))
+        BuildTwoPressureModel(42, 150, 250, 0.1)
+        JctObj(JctIndexFromTag(2)).JPresKnown.Pressure = 37
+        SetPipeInWindow(Act)
+        SetSolutionControl(Sub(f)
+                               f.OPT_SolutionMethod_LengthMachLimits.Checked = True
+                               f.BTN_OK.PerformClick()
+                           End Sub)
+        FORMMDI.MNU_AnalysisRun()
+        Assert.True(SolverConverged, SolverMessage)
+    End Sub
+
+    ' Pipe heat transfer, one pipe of 250 ft x 0.1 ft (A = 0.0078540 ft2) from 42 psia at 150 deg.
+    ' F (609.67 R) to 37 psia, by the default Length March with Mach Number Limits (cp = 0.23997
+    ' Btu/lbm-R). Isothermal at 95 deg. F (554.67 R): the gas enters at 554.67 R, its static
+    ' pressure from M1 (mdot = P1 A M1 sqrt(k gc / (R T)), P1 = 42 psi1^-3.5 psia), and flows by
+    ' the isothermal law between static pressures: mdot = 0.11152 lbm/s (f 0.017567 at Re 112140),
+    ' the exit at M2 0.068531, T0 = 554.67 psi2 = 555.19 R; heat 0.11152 cp (555.19 - 609.67) =
+    ' -1.4579 Btu/s.
+    <Fact>
+    Public Sub IsothermalPipeHoldsTheGasAtItsTemperature()
+        RunHeatTransferPipe(Sub(f)
+                                f.CMB_HeatTransferModel.SelectedIndex = f.CMB_HeatTransferModel.AFTListGetIndex(1)
+                                f.TXT_TAmb.Text = "95"
+                                Change_ComboBox_ListIndex(f.CMB_TAmbUnits, "deg. F", False, False, False)
+                                f.BTN_OK.PerformClick()
+                            End Sub)
+        Assert.InRange(PipeResults(1).Mdot, 0.11152 * 0.999, 0.11152 * 1.001)
+        Assert.InRange(PipeResults(1).TStatic2, 554.66, 554.68)
+        Assert.InRange(PipeResults(1).TStag2, 555.19 - 0.02, 555.19 + 0.02)
+        Assert.InRange(PipeResults(1).Q, -1.4579 * 1.002, -1.4579 * 0.998)
+    End Sub
+
+    ' Constant heat rate, 4.5 Btu/s typed in its window's heat rate units: along the pipe the gas
+    ' gains 4.5/250 Btu/s per ft. Hand: the one-dimensional flow of a perfect gas with friction
+    ' (f at the local Reynolds number) and heat (continuity, momentum and energy in P, T and V),
+    ' integrated in 2000 steps: mdot = 0.094954 lbm/s (0.10498 with no heat), T0 out = 609.67 +
+    ' 4.5 / (mdot cp) = 807.16 R.
+    <Fact>
+    Public Sub ConstantHeatRateHeatsTheGas()
+        RunHeatTransferPipe(Sub(f)
+                                f.CMB_HeatTransferModel.SelectedIndex = f.CMB_HeatTransferModel.AFTListGetIndex(4)
+                                f.TXT_TAmb.Text = "4.5"
+                                Assert.True(Change_ComboBox_ListIndex(f.CMB_TAmbUnits, "Btu/s", False, False, False))
+                                f.BTN_OK.PerformClick()
+                            End Sub)
+        Assert.InRange(PipeResults(1).Mdot, 0.094954 * 0.999, 0.094954 * 1.001)
+        Assert.InRange(PipeResults(1).TStag2, 807.16 - 0.2, 807.16 + 0.2)
+        Assert.InRange(PipeResults(1).Q, 4.5 * 0.999, 4.5 * 1.001)
+    End Sub
+
+    ' Convective heat transfer to 35 deg. F (494.67 R) through the interior film (Gnielinski,
+    ' h = 28-30 Btu/hr-ft2-R), a wall of k 26 Btu/hr-ft-R and 0.15 in, one insulation layer of k
+    ' 0.03 and 1.5 in and an exterior film of h 3: per ft 1/(h pi D) + ln(r2/r1)/(2 pi k) + ... +
+    ' 1/(h pi Do) = 0.1054 + 0.0014 + 5.8283 + 0.2829 = 6.2188 hr-ft-R/Btu, so T0 approaches the
+    ' ambient as T0 = Ta + (T0in - Ta) exp(-x / (3600 R mdot cp)). Hand (integrated as for the heat
+    ' rate): mdot = 0.10754 lbm/s, T0 out = 569.28 R, heat -1.0424 Btu/s.
+    <Fact>
+    Public Sub ConvectivePipeWithInsulationApproachesTheAmbient()
+        RunHeatTransferPipe(Sub(f) SetConvectiveGrid(f, {"Correlation", "26", "0.15", "0.03", "1.5", "3"}))
+
+        Assert.InRange(PipeResults(1).Mdot, 0.10754 * 0.999, 0.10754 * 1.001)
+        Assert.InRange(PipeResults(1).TStag2, 569.28 - 0.1, 569.28 + 0.1)
+        Assert.InRange(PipeResults(1).Q, -1.0424 * 1.002, -1.0424 * 0.998)
+    End Sub
+
+    ' Pipe 1's window, convective heat transfer to 35 deg. F: the interior film's source and its
+    ' coefficient, the wall's conductivity and thickness, insulation #1's (applied when given) and
+    ' the exterior coefficient, in Btu/hr-ft2-R, Btu/hr-ft-R and inches.
+    Private Shared Sub SetConvectiveGrid(ByVal f As PipeForm, ByVal Data() As String)
+        f.CMB_HeatTransferModel.SelectedIndex = f.CMB_HeatTransferModel.AFTListGetIndex(2)
+        f.TXT_TAmb.Text = "35"
+        Change_ComboBox_ListIndex(f.CMB_TAmbUnits, "deg. F", False, False, False)
+        Change_ComboBox_ListIndex(f.CMB_ConvectionCoefficientUnits, "Btu/hr-ft2-R", False, False, False)
+        Change_ComboBox_ListIndex(f.CMB_ConductivityUnits, "Btu/hr-ft-R", False, False, False)
+        Change_ComboBox_ListIndex(f.CMB_ThicknessUnits, "inches", False, False, False)
+        With f.GRD_HeatTransfer
+            .TextMatrix(1, 2) = If(Data(0) = "Correlation", Data(0), "User Specified")
+            If Data(0) <> "Correlation" Then .TextMatrix(1, 6) = Data(0)
+            .TextMatrix(2, 3) = Data(1)
+            .TextMatrix(2, 4) = Data(2)
+            If Len(Data(3)) > 0 Then
+                .Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpChecked, 3, 1) = C1.Win.C1FlexGrid.Classic.CellCheckedSettings.flexChecked
+                .TextMatrix(3, 3) = Data(3)
+                .TextMatrix(3, 4) = Data(4)
+            End If
+            .TextMatrix(6, 6) = Data(5)
+        End With
+        f.BTN_OK.PerformClick()
+    End Sub
+
+    ' The Heat Transfer table, for the pipe of a convective model with an interior film of 5
+    ' Btu/hr-ft2-R, the wall and an exterior film of 3 (no insulation): at the inlet the heat per ft
+    ' through R = 1/(5 pi 0.1) + ln(0.0625/0.05)/(2 pi 26) + 1/(3 pi 0.125) = 0.63662 + 0.0013659 +
+    ' 0.84883 = 1.48681 hr-ft-R/Btu is q = (494.67 - 609.67)/R = -77.347 Btu/hr-ft, so the inner wall
+    ' is at 609.67 + q 0.63662 = 560.43 R (100.76 deg. F) and its outside at 100.65 deg. F.
+    <Fact>
+    Public Sub HeatTransferTableShowsTheWallTemperatures()
+        RunHeatTransferPipe(Sub(f) SetConvectiveGrid(f, {"5", "26", "0.15", "", "", "3"}))
+
+        Dim Grid As RENVEVIAGrid = FORMOutput.GRD_PipeHeatTransfer
+        Assert.True(FORMOutput.TAB_PipeOutput.TabPages.Contains(Grid.Parent))
+        Dim Cell As Func(Of String, String) = Function(Header) Grid.TextMatrix(1, Enumerable.Range(1, Grid.Cols - 1).First(Function(c) Grid.TextMatrix(0, c).StartsWith(Header & vbCrLf)))
+        Assert.Equal("(deg. F)", Grid.TextMatrix(0, 2).Split(CChar(vbLf)).Last())
+        Assert.InRange(CDbl(Cell("T Inlet Wall Inside")), 100.76 - 0.02, 100.76 + 0.02)
+        Assert.InRange(CDbl(Cell("T Inlet Wall Outside")), 100.65 - 0.02, 100.65 + 0.02)
+        Assert.InRange(CDbl(Cell("T Ambient")), 34.99, 35.01)
+        Assert.True(CDbl(Cell("T Fluid Outlet")) < CDbl(Cell("T Fluid Inlet")))
     End Sub
 
 End Class
