@@ -113,8 +113,9 @@ Partial Module SolveMod
     ''' pipe, or steps of that length in LengthSegmentUnits), the Mach number methods in steps of the
     ''' Mach number increment (MachSize) where it rises, each within the other's limit as the method
     ''' names; the friction factor at each point's Reynolds number (PipeFf), each step's heat
-    ''' transfer at its start (PipeHeat). An isothermal pipe (heat transfer model 1) is marched in isothermal flow at its
-    ''' ambient temperature. WithLayers also gives the temperatures of the resistance grid.
+    ''' transfer at its start (PipeHeat). An isothermal pipe (heat transfer model 1) is marched in
+    ''' isothermal flow at its ambient temperature. WithLayers also gives the temperatures of the
+    ''' resistance grid.
     ''' </summary>
     Private Function PipeState(ByVal p As Integer, ByVal Mdot As Double, ByVal P0In As Double, ByVal T0In As Double, ByVal Reverse As Boolean, ByRef S As PipeStateInfo, Optional ByVal WithLayers As Boolean = False) As Boolean
         Dim C As MarchStepInfo
@@ -235,7 +236,7 @@ Partial Module SolveMod
     ''' </summary>
     Private Function IsothermalLaw(ByVal p As Integer, ByVal Mdot As Double, ByVal P0In As Double, ByVal T0In As Double, ByVal K As Double, ByRef C As MarchStepInfo, ByRef S As PipeStateInfo) As Boolean
         Dim A As Double = PipeObj(p).Area(diaChangeEnum.diaSolver)
-        Dim FLD As Double = PipeFf(p, Mdot, C.TIso, P0In) * PipeObj(p).LengthTotalFeet / PipeObj(p).IDFeet(diaChangeEnum.diaSolver) + K
+        Dim FLD As Double
         Dim P1 As Double = P0In * 144
         Dim DzL As Double = C.GDz * PipeObj(p).LengthTotalFeet
         Dim TIso As Double = C.TIso
@@ -247,6 +248,7 @@ Partial Module SolveMod
                                               End Function
 
         S.Ff = PipeFf(p, Mdot, C.TIso, P0In)
+        FLD = S.Ff * PipeObj(p).LengthTotalFeet / PipeObj(p).IDFeet(diaChangeEnum.diaSolver) + K
         Lo = Mdot / A * Math.Sqrt(P1 / (FluidDensity(P0In, C.TIso) * GC))
         If Lo >= P1 OrElse Law(Lo) < 0 Then Return False
         Hi = P1
