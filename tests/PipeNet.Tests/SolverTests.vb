@@ -600,6 +600,16 @@ Public Class SolverTests
         FORMMDI.MNU_AnalysisSolution()
     End Sub
 
+    ' The method Pick(window) chosen in the Solution Control window, then Analysis, Run.
+    Private Shared Sub RunBy(ByVal Pick As Func(Of SolutionControlForm, RadioButton))
+        SetSolutionControl(Sub(f)
+                               Pick(f).Checked = True
+                               f.BTN_OK.PerformClick()
+                           End Sub)
+        FORMMDI.MNU_AnalysisRun()
+        Assert.True(SolverConverged, SolverMessage)
+    End Sub
+
     ' The window of pipe 1 from the workspace; Act fills it and presses OK.
     Private Shared Sub SetPipeInWindow(ByVal Act As Action(Of PipeForm))
         Dialogs.Answer(Of PipeForm)(Act)
@@ -619,13 +629,7 @@ Public Class SolverTests
     <Fact>
     Public Sub LengthMarchGivesFannoFlowAndLumpedIsothermalTheIsothermalLaw()
         BuildTwoPressureModel(19, 70, 10, 0.05)
-        SetSolutionControl(Sub(f)
-                               f.OPT_SolutionMethod_LengthMarch.Checked = True
-                               f.BTN_OK.PerformClick()
-                           End Sub)
-        FORMMDI.MNU_AnalysisRun()
-
-        Assert.True(SolverConverged, SolverMessage)
+        RunBy(Function(f) f.OPT_SolutionMethod_LengthMarch)
         Assert.InRange(PipeResults(1).Mdot, 0.058042 * 0.999, 0.058042 * 1.001)
 
         SetSolutionControl(Sub(f)
@@ -659,18 +663,27 @@ Public Class SolverTests
                                f.BTN_OK.PerformClick()
                            End Sub)
 
-        For Each Back As Single In {30, 5}
-            JctObj(JctIndexFromTag(2)).JPresKnown.Pressure = Back
+        RunAtBackPressures(2, {30, 5}, 0.28307,
+                           Sub()
+                               Assert.InRange(PipeResults(1).Mach2, 0.9999, 1.0001)
+                               Assert.InRange(PipeResults(1).PStatic2, 22.891 - 0.02, 22.891 + 0.02)
+                               Assert.InRange(PipeResults(1).Vel2, PipeResults(1).Sonic2 - 0.1, PipeResults(1).Sonic2 + 0.1)
+                               Assert.Equal(ChokeParams.CHOKED_REGULAR, PipeObj(1).ChokeStatus)
+                               Assert.Contains("P1", FORMOutput.LST_SonicChoking.Items(0).ToString())
+                               Assert.Contains(FORMOutput.LST_GeneralWarnings.Items.Cast(Of Object), Function(w) w.ToString().Contains("Sonic choking"))
+                           End Sub)
+    End Sub
+
+    ' Runs the model with each of the back pressures Backs at junction Tag: it passes the choked
+    ' flow MChoked (lbm/s) in pipe 1 each time, and Check holds.
+    Private Shared Sub RunAtBackPressures(ByVal Tag As Integer, ByVal Backs() As Single, ByVal MChoked As Double, ByVal Check As Action)
+        For Each Back As Single In Backs
+            JctObj(JctIndexFromTag(Tag)).JPresKnown.Pressure = Back
             FORMMDI.MNU_AnalysisRun()
 
             Assert.True(SolverConverged, SolverMessage)
-            Assert.InRange(PipeResults(1).Mdot, 0.28307 * 0.999, 0.28307 * 1.001)
-            Assert.InRange(PipeResults(1).Mach2, 0.9999, 1.0001)
-            Assert.InRange(PipeResults(1).PStatic2, 22.891 - 0.02, 22.891 + 0.02)
-            Assert.InRange(PipeResults(1).Vel2, PipeResults(1).Sonic2 - 0.1, PipeResults(1).Sonic2 + 0.1)
-            Assert.Equal(ChokeParams.CHOKED_REGULAR, PipeObj(1).ChokeStatus)
-            Assert.Contains("P1", FORMOutput.LST_SonicChoking.Items(0).ToString())
-            Assert.Contains(FORMOutput.LST_GeneralWarnings.Items.Cast(Of Object), Function(w) w.ToString().Contains("Sonic choking"))
+            Assert.InRange(PipeResults(1).Mdot, MChoked * 0.999, MChoked * 1.001)
+            Check()
         Next
     End Sub
 
@@ -690,15 +703,11 @@ Public Class SolverTests
                                          f.BTN_OK.PerformClick()
                                      End Sub)
 
-        For Each Back As Single In {14.7, 10}
-            JctObj(JctIndexFromTag(3)).JPresKnown.Pressure = Back
-            FORMMDI.MNU_AnalysisRun()
-
-            Assert.True(SolverConverged, SolverMessage)
-            Assert.InRange(PipeResults(1).Mdot, 0.33752 * 0.999, 0.33752 * 1.001)
-            Assert.InRange(JctResults(j).PStagIn, 97.205 - 0.01, 97.205 + 0.01)
-            Assert.True(JctResults(j).Choked)
-        Next
+        RunAtBackPressures(3, {14.7, 10}, 0.33752,
+                           Sub()
+                               Assert.InRange(JctResults(j).PStagIn, 97.205 - 0.01, 97.205 + 0.01)
+                               Assert.True(JctResults(j).Choked)
+                           End Sub)
     End Sub
 
     ' One pipe of 250 ft x 0.1 ft from 42 psia at 150 deg. F to 37 psia, its window filled by Act,
@@ -707,12 +716,7 @@ Public Class SolverTests
         BuildTwoPressureModel(42, 150, 250, 0.1)
         JctObj(JctIndexFromTag(2)).JPresKnown.Pressure = 37
         SetPipeInWindow(Act)
-        SetSolutionControl(Sub(f)
-                               f.OPT_SolutionMethod_LengthMachLimits.Checked = True
-                               f.BTN_OK.PerformClick()
-                           End Sub)
-        FORMMDI.MNU_AnalysisRun()
-        Assert.True(SolverConverged, SolverMessage)
+        RunBy(Function(f) f.OPT_SolutionMethod_LengthMachLimits)
     End Sub
 
     ' Pipe heat transfer, one pipe of 250 ft x 0.1 ft (A = 0.0078540 ft2) from 42 psia at 150 deg.
