@@ -5,7 +5,10 @@
 '   P1^2 - P2^2 = (mdot/A)^2 R T / gc (f L/D + 2 ln(P1/P2)),  f by Colebrook at Re = mdot D/(A mu),
 ' and a junction loss dP = K (mdot/A)^2 / (2 rho1 gc) at the density of its inlet, 20 psia at the inlet
 ' and 14.7 psia at the outlet unless said otherwise; the pipes and junction were solved together
-' (bisection on the junction pressure). With no junction loss the flow is 0.12328 lbm/s.
+' (bisection on the junction pressure). With no junction loss the flow is 0.12328 lbm/s. The models
+' are set to that law, Lumped Isothermal with no temperature given (each pipe at its inlet's).
+' The steady solver's solution methods, sonic choking and pipe heat transfer (at the end) have
+' their own hand values.
 Public Class SolverTests
     Implements IDisposable
 
@@ -53,6 +56,8 @@ Public Class SolverTests
         SystemData.ProjectFluid(1) = New CFluid
         SystemData.ProjectFluid(1).FluidName = "air"
         SystemData.NumberOfProjectFluids = 1
+        SolutionData.SolutionMethod = 7
+        SolutionData.IsothermalTemperatureUnits = "None"
         SetModelStatus(False, True, False)
         Return JctIndexFromTag(2)
     End Function
@@ -585,6 +590,231 @@ Public Class SolverTests
         Assert.Equal("68", Row(Header.IndexOf("Temperature")))
         Assert.Equal("14.7", Row(Header.IndexOf("Elevation")))
         Assert.Equal("15.20", Row(Header.IndexOf("Initial Pressure")))
+    End Sub
+
+    ' The Solution Control window from its menu command; Act sets its entries and presses OK
+    ' (after a run, OK to the question whether to clear the results, with ClearsResults).
+    Private Shared Sub SetSolutionControl(ByVal Act As Action(Of SolutionControlForm), Optional ByVal ClearsResults As Boolean = False)
+        Dialogs.Answer(Of SolutionControlForm)(Act)
+        If ClearsResults Then Dialogs.Answer(Of GeneralOptionsForm)(Sub(f) f.BTN_OK.PerformClick())
+        FORMMDI.MNU_AnalysisSolution()
+    End Sub
+
+    ' The method Pick(window) chosen in the Solution Control window, then Analysis, Run.
+    Private Shared Sub RunBy(ByVal Pick As Func(Of SolutionControlForm, RadioButton))
+        SetSolutionControl(Sub(f)
+                               Pick(f).Checked = True
+                               f.BTN_OK.PerformClick()
+                           End Sub)
+        FORMMDI.MNU_AnalysisRun()
+        Assert.True(SolverConverged, SolverMessage)
+    End Sub
+
+    ' The window of pipe 1 from the workspace; Act fills it and presses OK.
+    Private Shared Sub SetPipeInWindow(ByVal Act As Action(Of PipeForm))
+        Dialogs.Answer(Of PipeForm)(Act)
+        FORMWorkspace.WorkspacePipeIndex = 1
+        OpenSpecWindow()
+        Assert.Empty(Dialogs.Messages)
+    End Sub
+
+    ' Solution methods, one 10 ft pipe of 0.05 ft (A = 0.0019635 ft2) from 19 psia at 70 deg. F
+    ' (529.67 R) to 14.7 psia, air (R = 53.353 ft-lbf/lbm-R, k = 1.4). Length March, adiabatic:
+    ' Fanno flow, f L/D = F(M1) - F(M2) with F(M) = (1 - M^2)/(k M^2) + (k + 1)/(2k) ln((k + 1) M^2 /
+    ' (2 + (k - 1) M^2)), M1 from mdot = P0 A M1 sqrt(k gc/(R T0)) psi1^-3 (psi = 1 + 0.2 M^2), the
+    ' exit's P2 = P1 (M1/M2) (psi1/psi2)^0.5 and P2 psi2^3.5 = 14.7 psia: mdot = 0.058042 lbm/s (M1
+    ' 0.28392, M2 0.38117, f 0.017252 at Re 122450). Lumped Isothermal at 200 deg. F (659.67 R), the
+    ' isothermal law P1^2 - P2^2 = (mdot/A)^2 R T/gc (f L/D + 2 ln(P1/P2)): 0.050197 lbm/s (f
+    ' 0.018449 at Re 88690), the gas leaving at 659.67 R.
+    <Fact>
+    Public Sub LengthMarchGivesFannoFlowAndLumpedIsothermalTheIsothermalLaw()
+        BuildTwoPressureModel(19, 70, 10, 0.05)
+        RunBy(Function(f) f.OPT_SolutionMethod_LengthMarch)
+        Assert.InRange(PipeResults(1).Mdot, 0.058042 * 0.999, 0.058042 * 1.001)
+
+        SetSolutionControl(Sub(f)
+                               f.OPT_SolutionMethod_LumpedIsothermal.Checked = True
+                               f.TXT_IsothermalTemperature.Text = "200"
+                               Change_ComboBox_ListIndex(f.CMB_IsothermalTemperatureUnits, "deg. F", False, False, False)
+                               f.BTN_OK.PerformClick()
+                           End Sub, True)
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(PipeResults(1).Mdot, 0.050197 * 0.999, 0.050197 * 1.001)
+        Assert.InRange(PipeResults(1).TStag2, 659.66, 659.68)
+        Assert.Empty(Dialogs.Messages)
+    End Sub
+
+    ' A choked pipe: 10 ft of 0.05 ft, relative roughness 0.01, from 100 psia at 70 deg. F, by the
+    ' default Length March with Mach Number Limits. Fanno flow chokes it when f L/D = F(M1): M1 =
+    ' 0.26116, mdot = 0.28307 lbm/s (f 0.038006 at Re 596060), its exit at Mach 1 and P* = P1 M1
+    ' (psi1/1.2)^0.5 = 22.891 psia static (P0* 43.331 psia): 30 or 5 psia beyond it pass that flow.
+    <Fact>
+    Public Sub ChokedPipePassesItsSonicFlowWhateverTheBackPressure()
+        BuildTwoPressureModel(100, 70, 10, 0.05)
+        SetPipeInWindow(Sub(f)
+                            f.CMB_FrictionType.SelectedIndex = f.CMB_FrictionType.AFTListGetIndex(1)
+                            f.TXT_Friction.Text = "0.01"
+                            f.BTN_OK.PerformClick()
+                        End Sub)
+        SetSolutionControl(Sub(f)
+                               f.OPT_SolutionMethod_LengthMachLimits.Checked = True
+                               f.BTN_OK.PerformClick()
+                           End Sub)
+
+        RunAtBackPressures(2, {30, 5}, 0.28307,
+                           Sub()
+                               Assert.InRange(PipeResults(1).Mach2, 0.9999, 1.0001)
+                               Assert.InRange(PipeResults(1).PStatic2, 22.891 - 0.02, 22.891 + 0.02)
+                               Assert.InRange(PipeResults(1).Vel2, PipeResults(1).Sonic2 - 0.1, PipeResults(1).Sonic2 + 0.1)
+                               Assert.Equal(ChokeParams.CHOKED_REGULAR, PipeObj(1).ChokeStatus)
+                               Assert.Contains("P1", FORMOutput.LST_SonicChoking.Items(0).ToString())
+                               Assert.Contains(FORMOutput.LST_GeneralWarnings.Items.Cast(Of Object), Function(w) w.ToString().Contains("Sonic choking"))
+                           End Sub)
+    End Sub
+
+    ' Runs the model with each of the back pressures Backs at junction Tag: it passes the choked
+    ' flow MChoked (lbm/s) in pipe 1 each time, and Check holds.
+    Private Shared Sub RunAtBackPressures(ByVal Tag As Integer, ByVal Backs() As Single, ByVal MChoked As Double, ByVal Check As Action)
+        For Each Back As Single In Backs
+            JctObj(JctIndexFromTag(Tag)).JPresKnown.Pressure = Back
+            FORMMDI.MNU_AnalysisRun()
+
+            Assert.True(SolverConverged, SolverMessage)
+            Assert.InRange(PipeResults(1).Mdot, MChoked * 0.999, MChoked * 1.001)
+            Check()
+        Next
+    End Sub
+
+    ' A bend of K 0.5 with a CdA (for sonic choking) of 0.15 in2, J1 at 100 psia: it passes at most
+    ' the sonic flow of its CdA from its inlet's stagnation pressure P0, mdot* = CdA P0 sqrt(k gc /
+    ' (R T0)) (2/2.4)^3 = 0.023148 CdA P0 (psf), where pipe 1's isothermal law at that flow gives
+    ' P0 = 97.205 psia: 0.33752 lbm/s (its K alone would pass more), with 14.7 or 10 psia beyond.
+    <Fact>
+    Public Sub BendCdAChokesItsFlow()
+        Dim j As Integer = BuildJunctionModel(JunctionTypeEnum.ELBOW, 1)
+        JctObj(JctIndexFromTag(1)).JPresKnown.Pressure = 100
+        SetInWindow(Of ElbowForm)(j, Sub(f)
+                                         f.OPT_Type_User.Checked = True
+                                         f.TXT_Loss.Text = "0.5"
+                                         f.TXT_RestrictedArea.Text = "0.15"
+                                         f.CMB_RestrictedAreaUnits.Text = "inches2"
+                                         f.BTN_OK.PerformClick()
+                                     End Sub)
+
+        RunAtBackPressures(3, {14.7, 10}, 0.33752,
+                           Sub()
+                               Assert.InRange(JctResults(j).PStagIn, 97.205 - 0.01, 97.205 + 0.01)
+                               Assert.True(JctResults(j).Choked)
+                           End Sub)
+    End Sub
+
+    ' One pipe of 250 ft x 0.1 ft from 42 psia at 150 deg. F to 37 psia, its window filled by Act,
+    ' run by the default Length March with Mach Number Limits set in the Solution Control.
+    Private Shared Sub RunHeatTransferPipe(ByVal Act As Action(Of PipeForm))
+        BuildTwoPressureModel(42, 150, 250, 0.1)
+        JctObj(JctIndexFromTag(2)).JPresKnown.Pressure = 37
+        SetPipeInWindow(Act)
+        RunBy(Function(f) f.OPT_SolutionMethod_LengthMachLimits)
+    End Sub
+
+    ' Pipe heat transfer, one pipe of 250 ft x 0.1 ft (A = 0.0078540 ft2) from 42 psia at 150 deg.
+    ' F (609.67 R) to 37 psia, by the default Length March with Mach Number Limits (cp = 0.23997
+    ' Btu/lbm-R). Isothermal at 95 deg. F (554.67 R): the gas enters at 554.67 R, its static
+    ' pressure from M1 (mdot = P1 A M1 sqrt(k gc / (R T)), P1 = 42 psi1^-3.5 psia), and flows by
+    ' the isothermal law between static pressures: mdot = 0.11152 lbm/s (f 0.017567 at Re 112140),
+    ' the exit at M2 0.068531, T0 = 554.67 psi2 = 555.19 R; heat 0.11152 cp (555.19 - 609.67) =
+    ' -1.4579 Btu/s.
+    <Fact>
+    Public Sub IsothermalPipeHoldsTheGasAtItsTemperature()
+        RunHeatTransferPipe(Sub(f)
+                                f.CMB_HeatTransferModel.SelectedIndex = f.CMB_HeatTransferModel.AFTListGetIndex(1)
+                                f.TXT_TAmb.Text = "95"
+                                Change_ComboBox_ListIndex(f.CMB_TAmbUnits, "deg. F", False, False, False)
+                                f.BTN_OK.PerformClick()
+                            End Sub)
+        Assert.InRange(PipeResults(1).Mdot, 0.11152 * 0.999, 0.11152 * 1.001)
+        Assert.InRange(PipeResults(1).TStatic2, 554.66, 554.68)
+        Assert.InRange(PipeResults(1).TStag2, 555.19 - 0.02, 555.19 + 0.02)
+        Assert.InRange(PipeResults(1).Q, -1.4579 * 1.002, -1.4579 * 0.998)
+    End Sub
+
+    ' Constant heat rate, 4.5 Btu/s typed in its window's heat rate units: along the pipe the gas
+    ' gains 4.5/250 Btu/s per ft. Hand: the one-dimensional flow of a perfect gas with friction
+    ' (f at the local Reynolds number) and heat (continuity, momentum and energy in P, T and V),
+    ' integrated in 2000 steps: mdot = 0.094954 lbm/s (0.10498 with no heat), T0 out = 609.67 +
+    ' 4.5 / (mdot cp) = 807.16 R.
+    <Fact>
+    Public Sub ConstantHeatRateHeatsTheGas()
+        RunHeatTransferPipe(Sub(f)
+                                f.CMB_HeatTransferModel.SelectedIndex = f.CMB_HeatTransferModel.AFTListGetIndex(4)
+                                f.TXT_TAmb.Text = "4.5"
+                                Assert.True(Change_ComboBox_ListIndex(f.CMB_TAmbUnits, "Btu/s", False, False, False))
+                                f.BTN_OK.PerformClick()
+                            End Sub)
+        Assert.InRange(PipeResults(1).Mdot, 0.094954 * 0.999, 0.094954 * 1.001)
+        Assert.InRange(PipeResults(1).TStag2, 807.16 - 0.2, 807.16 + 0.2)
+        Assert.InRange(PipeResults(1).Q, 4.5 * 0.999, 4.5 * 1.001)
+    End Sub
+
+    ' Convective heat transfer to 35 deg. F (494.67 R) through the interior film (Gnielinski,
+    ' h = 28-30 Btu/hr-ft2-R), a wall of k 26 Btu/hr-ft-R and 0.15 in, one insulation layer of k
+    ' 0.03 and 1.5 in and an exterior film of h 3: per ft 1/(h pi D) + ln(r2/r1)/(2 pi k) + ... +
+    ' 1/(h pi Do) = 0.1054 + 0.0014 + 5.8283 + 0.2829 = 6.2188 hr-ft-R/Btu, so T0 approaches the
+    ' ambient as T0 = Ta + (T0in - Ta) exp(-x / (3600 R mdot cp)). Hand (integrated as for the heat
+    ' rate): mdot = 0.10754 lbm/s, T0 out = 569.28 R, heat -1.0424 Btu/s.
+    <Fact>
+    Public Sub ConvectivePipeWithInsulationApproachesTheAmbient()
+        RunHeatTransferPipe(Sub(f) SetConvectiveGrid(f, {"Correlation", "26", "0.15", "0.03", "1.5", "3"}))
+
+        Assert.InRange(PipeResults(1).Mdot, 0.10754 * 0.999, 0.10754 * 1.001)
+        Assert.InRange(PipeResults(1).TStag2, 569.28 - 0.1, 569.28 + 0.1)
+        Assert.InRange(PipeResults(1).Q, -1.0424 * 1.002, -1.0424 * 0.998)
+    End Sub
+
+    ' Pipe 1's window, convective heat transfer to 35 deg. F: the interior film's source and its
+    ' coefficient, the wall's conductivity and thickness, insulation #1's (applied when given) and
+    ' the exterior coefficient, in Btu/hr-ft2-R, Btu/hr-ft-R and inches.
+    Private Shared Sub SetConvectiveGrid(ByVal f As PipeForm, ByVal Data() As String)
+        f.CMB_HeatTransferModel.SelectedIndex = f.CMB_HeatTransferModel.AFTListGetIndex(2)
+        f.TXT_TAmb.Text = "35"
+        Change_ComboBox_ListIndex(f.CMB_TAmbUnits, "deg. F", False, False, False)
+        Change_ComboBox_ListIndex(f.CMB_ConvectionCoefficientUnits, "Btu/hr-ft2-R", False, False, False)
+        Change_ComboBox_ListIndex(f.CMB_ConductivityUnits, "Btu/hr-ft-R", False, False, False)
+        Change_ComboBox_ListIndex(f.CMB_ThicknessUnits, "inches", False, False, False)
+        With f.GRD_HeatTransfer
+            .TextMatrix(1, 2) = If(Data(0) = "Correlation", Data(0), "User Specified")
+            If Data(0) <> "Correlation" Then .TextMatrix(1, 6) = Data(0)
+            .TextMatrix(2, 3) = Data(1)
+            .TextMatrix(2, 4) = Data(2)
+            If Len(Data(3)) > 0 Then
+                .Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpChecked, 3, 1) = C1.Win.C1FlexGrid.Classic.CellCheckedSettings.flexChecked
+                .TextMatrix(3, 3) = Data(3)
+                .TextMatrix(3, 4) = Data(4)
+            End If
+            .TextMatrix(6, 6) = Data(5)
+        End With
+        f.BTN_OK.PerformClick()
+    End Sub
+
+    ' The Heat Transfer table, for the pipe of a convective model with an interior film of 5
+    ' Btu/hr-ft2-R, the wall and an exterior film of 3 (no insulation): at the inlet the heat per ft
+    ' through R = 1/(5 pi 0.1) + ln(0.0625/0.05)/(2 pi 26) + 1/(3 pi 0.125) = 0.63662 + 0.0013659 +
+    ' 0.84883 = 1.48681 hr-ft-R/Btu is q = (494.67 - 609.67)/R = -77.347 Btu/hr-ft, so the inner wall
+    ' is at 609.67 + q 0.63662 = 560.43 R (100.76 deg. F) and its outside at 100.65 deg. F.
+    <Fact>
+    Public Sub HeatTransferTableShowsTheWallTemperatures()
+        RunHeatTransferPipe(Sub(f) SetConvectiveGrid(f, {"5", "26", "0.15", "", "", "3"}))
+
+        Dim Grid As RENVEVIAGrid = FORMOutput.GRD_PipeHeatTransfer
+        Assert.True(FORMOutput.TAB_PipeOutput.TabPages.Contains(Grid.Parent))
+        Dim Cell As Func(Of String, String) = Function(Header) Grid.TextMatrix(1, Enumerable.Range(1, Grid.Cols - 1).First(Function(c) Grid.TextMatrix(0, c).StartsWith(Header & vbCrLf)))
+        Assert.Equal("(deg. F)", Grid.TextMatrix(0, 2).Split(CChar(vbLf)).Last())
+        Assert.InRange(CDbl(Cell("T Inlet Wall Inside")), 100.76 - 0.02, 100.76 + 0.02)
+        Assert.InRange(CDbl(Cell("T Inlet Wall Outside")), 100.65 - 0.02, 100.65 + 0.02)
+        Assert.InRange(CDbl(Cell("T Ambient")), 34.99, 35.01)
+        Assert.True(CDbl(Cell("T Fluid Outlet")) < CDbl(Cell("T Fluid Inlet")))
     End Sub
 
 End Class
