@@ -2147,10 +2147,23 @@ Friend Class CJctFlowKnown
 
     End Sub
 
+    ''' <summary>
+    ''' The assigned flow of the first transient table at the simulation time, or, with events, of
+    ''' the table of the last event taken (the junction's TransEventFlag) from that event's time
+    ''' (none yet: the steady flow), in the table's flow units or in percent of the steady flow, in
+    ''' lbm/sec times the slurry multiplier, as SetupInitialSolverData sets the steady flow.
+    ''' </summary>
     Public Sub TransientUpdate()
-
-        Exit Sub
-
+        Dim Value As Single
+        Dim n As Integer
+        If AbsoluteTime <> 0 Then n = JctObj(ParentJctIndex).TransEventFlag - 1
+        If Not TransientExists Or n < 0 Then Exit Sub
+        Value = SolveMod.TransientTableValue(mvarTransientData(n), RepeatTransient(n), JctObj(ParentJctIndex).EventStartTime)
+        If PctDependentValues = 0 Then
+            FlowSolver = Value * Convert_To_lbm_s(mvarTransientData(n).YUnits(1)) * SlurryFlowMultiplier
+        Else
+            FlowSolver = SteadyFlow * SlurryFlowMultiplier * Value / 100
+        End If
 
     End Sub
 

@@ -323,7 +323,33 @@ Partial Friend Class CJctPump
 
 	End Sub
 	
+	''' <summary>
+	''' The first transient table at the simulation time, or, with events, the table of the last
+	''' event taken (the junction's TransEventFlag) from that event's time (none yet: the steady
+	''' values), for a compressor/fan on its curve: its speed in percent of the curve's speed (or
+	''' of the steady speed) when it is not controlled, else its control set point in the control
+	''' units (or in percent of the set point), converted as UpdateDensityDependentValues converts
+	''' the set point for the solver. The fixed flow, rise and ratio types take no table.
+	''' </summary>
 	Public Sub TransientUpdate()
+		Dim Value As Single
+		Dim n As Integer
+		If AbsoluteTime <> 0 Then n = JctObj(ParentJctIndex).TransEventFlag - 1
+		If Not TransientExists Or n < 0 Or PumpType <> 0 Then Exit Sub
+		Value = SolveMod.TransientTableValue(mvarTransientData(n), RepeatTransient(n), JctObj(ParentJctIndex).EventStartTime)
+		If ControlType = 0 Then
+			SpeedSolver = If(PctDependentValues = 0, 1, SteadySpeed) * Value / 100
+			Exit Sub
+		End If
+		If PctDependentValues <> 0 Then Value = ControlValue * Value / 100
+		Select Case ControlType
+			Case 1
+				mvarCompressorControlFlowVol = Value * UNITS.Convert_To_CFS(ControlUnits) * NumberParallelPumps
+			Case 2
+				mvarPumpControlFlow = Value * UNITS.Convert_To_lbm_s(ControlUnits) * NumberParallelPumps
+			Case 4, 6
+				mvarPumpControlPressure = UNITS.ConvertPressure(Value, ControlUnits, "", SolveMod.GetPAmbientAt(PressureAmbientLocationEnum.UseElevation, 0, 0, JctObj(ParentJctIndex).JctElevation(If(ControlType = 4, 2, 1)), 0))
+		End Select
 	End Sub
 	
 	''' <summary>

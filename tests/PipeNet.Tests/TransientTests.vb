@@ -151,13 +151,13 @@ Public Class TransientTests
         Assert.Equal({16.0, 14.7}, Pressures(), New ToleranceComparer)
     End Sub
 
-    ''' <summary>The mass flows of pipe PipeTag at the written steps (from 1), read back as the graphs read them.</summary>
-    Private Shared Function WrittenFlows(ByVal PipeTag As Integer) As Single()
+    ''' <summary>The mass flows (or Param) of pipe PipeTag at the written steps (from 1), read back as the graphs read them.</summary>
+    Private Shared Function WrittenFlows(ByVal PipeTag As Integer, Optional ByVal Param As PipeOutputParameters = PipeOutputParameters.OUT_PIPE_MDOT) As Single()
         Dim NumPoints As Integer
         Dim Flows() As Single = Nothing
         Dim Times() As Single = Nothing
         TransOutFile.OpenFile(False, -1, False)
-        TransOutFile.GetRangeValues(TransObjTypeEnum.TransObjTypePipe, PipeIndexFromTag(PipeTag), PipeOutputParameters.OUT_PIPE_MDOT, NumPoints, Flows, 0, TransientControl.StopTimeSeconds, -1, -1, "None", True, False, Times)
+        TransOutFile.GetRangeValues(TransObjTypeEnum.TransObjTypePipe, PipeIndexFromTag(PipeTag), Param, NumPoints, Flows, 0, TransientControl.StopTimeSeconds, -1, -1, "None", True, False, Times)
         TransOutFile.CloseFile(False)
         ReDim Preserve Flows(NumPoints)
         Return Flows
@@ -486,6 +486,75 @@ Public Class TransientTests
         Dim Flows() As Single = WrittenFlows(1)
         Assert.Equal(14, Flows.Length - 1)
         Assert.InRange(Flows(14), 0.0000072556 * 0.99, 0.0000072556 * 1.01)
+    End Sub
+
+    ' J1 (20 psia) and J2 (14.7) of the two-pressure model; the tables set in the assigned flow and
+    ' compressor windows, steps of 0.5 s to 2 s, each step solved quasi-steady through narrow pipes
+    ' (laminar: mdot = C (Pa^2 - Pb^2), C = 1.1510E-11 lbm/s per (lbf/ft2)^2 as above). Hand at 0,
+    ' 0.5, 1, 1.5, 2 s:
+    ' - assigned flow J3 into pipe 2 to J2, 2E-5 lbm/s at 100, 50, 200 % at 0, 1, 2 s: 2, 1.5, 1,
+    '   2.5, 4 E-5 lbm/s, so J3 (pipe 2's inlet) at (P2^2 + mdot / C)^0.5: 17.3174, 16.7015,
+    '   16.0621, 17.9120, 19.5880 psia;
+    ' - compressor J4 fed by pipe 3 from J1, discharging by pipe 4 (0.5 ft across, no drop) into
+    '   J2, its curve rising 2 - 10 Q^2 psid (Q lbm/hr), at the speed fraction s by the affinity laws
+    '   2 s^2 - 10 Q^2, speed 100, 70, 90 % at 0, 1, 2 s: its inlet at 14.7 psia less the rise,
+    '   C (P1^2 - Pin^2) = mdot by bisection: 5.4594E-5, 5.1344E-5, 4.8519E-5, 5.0352E-5, 5.2383E-5
+    '   lbm/s.
+    <Fact>
+    Public Sub AssignedFlowAndCompressorSpeedTablesSetEachStep()
+        BuildTwoPressureModel(20)
+        Dim Api As New AFTAPI.AFTAPIService
+        Assert.Equal("", Api.AFTAPIAddJctByCoords(JunctionTypeEnum.FLOW_KNOWN, 3, 250, 200))
+        Assert.Equal("", Api.AFTAPIAddJctByCoords(JunctionTypeEnum.PUMP, 4, 250, 400))
+        For Each Pipe As Integer() In {New Integer() {2, 3, 2, 1000}, New Integer() {3, 1, 4, 1000}, New Integer() {4, 4, 2, 10}}
+            AddNarrowPipe(Pipe(0), Pipe(1), Pipe(2), Pipe(3))
+        Next
+        PipeObj(PipeIndexFromTag(4)).ID = 0.5
+        ' What the compressor window's curve fit leaves for this curve.
+        With JctObj(JctIndexFromTag(4)).JPump
+            .PumpType = 0
+            .AddPumpConfig()
+            .CurrentConfig = 1
+            .FlowType = 1
+            .FlowUnits = "lbm/hr"
+            .PressureType = 1
+            .PressureUnits = "psid"
+            .PumpConfig(1).CurveFitConstant(0) = 2
+            .PumpConfig(1).CurveFitConstant(2) = -10
+        End With
+        Dialogs.Answer(Of FlowJctForm)(Sub(f)
+                                           f.OPT_Location_Inflow.Checked = True
+                                           f.TXT_Flow.Text = "0.00002"
+                                           Change_ComboBox_ListIndex(f.CMB_FlowUnits, "lbm/sec", False, False, False)
+                                           f.TXT_Temperature.Text = "68"
+                                           Change_ComboBox_ListIndex(f.CMB_TemperatureUnits, "deg. F", False, False, False)
+                                           Change_ComboBox_ListIndex(f.CMB_Fluid, "air", False, False, False)
+                                           f.OPT_AbsoluteTransient_Relative.Checked = True
+                                           FillTable(f.GRD_TransientData_FirstTransient, "0", "100", "1", "50", "2", "200")
+                                           f.BTN_OK.PerformClick()
+                                       End Sub)
+        Dialogs.Answer(Of PumpForm)(Sub(f)
+                                        f.TXT_Speed.Text = "100"
+                                        FillTable(f.GRD_TransientData_FirstTransient, "0", "100", "1", "70", "2", "90")
+                                        f.BTN_OK.PerformClick()
+                                    End Sub)
+        For Tag As Integer = 3 To 4
+            FORMWorkspace.WorkspaceJctIndex = JctIndexFromTag(Tag)
+            OpenSpecWindow()
+        Next
+        SetTimes(0.5, 1)
+        TransientControl.StopTime = 2
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.Empty(Dialogs.Messages)
+        Dim Pressures() As Single = WrittenFlows(2, PipeOutputParameters.OUT_PIPE_PO_IN)
+        Dim Flows() As Single = WrittenFlows(3)
+        Dim Hand()() As Double = {New Double() {17.3174, 16.7015, 16.0621, 17.912, 19.588}, New Double() {0.000054594, 0.000051344, 0.000048519, 0.000050352, 0.000052383}}
+        For i As Integer = 0 To 4
+            Assert.InRange(Pressures(i + 1), Hand(0)(i) - 0.002, Hand(0)(i) + 0.002)
+            Assert.InRange(Flows(i + 1), Hand(1)(i) * 0.99, Hand(1)(i) * 1.01)
+        Next
     End Sub
 
 End Class
