@@ -79,6 +79,40 @@ Partial Module COMPDATA
             ' table.
             SetOutputParamDisplayStatus(PipeOutputParams, LocalUDT.NumPipeParams, LocalUDT.DisplayOrderPipe, LocalUDT.NumPipeParamsUsed)
         End If
+        'PipeTrans
+        If OutputType = objtypesEnum.objtypeBoth Or OutputType = objtypesEnum.objtypePipeTransient Then
+            'Find Number of Parameters to Display
+            CountOfParams = 0
+            ' Pipe transient AppDefault values must lie between 1 and the number of its parameters.
+            ReDim HoldParamIDList(UBound(PipeTransOutputParams))
+            ReDim HoldUnitsList(UBound(PipeTransOutputParams))
+            For i = 1 To UBound(PipeTransOutputParams)
+                With PipeTransOutputParams(i)
+                    If .AppDefault > 0 And .DisplayStatus >= 0 Then
+                        CountOfParams = CountOfParams + 1
+                        HoldParamIDList(.AppDefault) = i
+                        If .UsesUnits Then
+                            HoldUnitsList(.AppDefault) = UNITS.GetDefaultUnits(.UnitType, ParameterData.UnitSystem)
+                        Else
+                            HoldUnitsList(.AppDefault) = "None"
+                        End If
+                    End If
+                End With
+            Next i
+            'Assign Parameters to Arrays
+            ReDim LocalUDT.DisplayOrderPipeTrans(0 To CountOfParams)
+            CountOfParams = 0
+            For i = 1 To UBound(PipeTransOutputParams)
+                If HoldParamIDList(i) > 0 Then
+                    CountOfParams = CountOfParams + 1
+                    LocalUDT.DisplayOrderPipeTrans(CountOfParams).ParamID = HoldParamIDList(i)
+                    LocalUDT.DisplayOrderPipeTrans(CountOfParams).OutputDisplayUnits = HoldUnitsList(i)
+                    LocalUDT.DisplayOrderPipeTrans(CountOfParams).GridColumn = 0
+                End If
+            Next i
+            LocalUDT.NumPipeTransParamsUsed = CountOfParams
+            SetOutputParamDisplayStatus(PipeTransOutputParams, UBound(PipeTransOutputParams), LocalUDT.DisplayOrderPipeTrans, LocalUDT.NumPipeTransParamsUsed)
+        End If
 
 
         ' Builds the table in the same two passes as the pipe table, using the junction parameter
@@ -121,6 +155,40 @@ Partial Module COMPDATA
             LocalUDT.NumJctParamsUsed = CountOfParams
             SetOutputParamDisplayStatus(JctOutputParams, LocalUDT.NumJctParams, LocalUDT.DisplayOrderJct, LocalUDT.NumJctParamsUsed)
         End If
+        'JctTrans
+        If OutputType = objtypesEnum.objtypeBoth Or OutputType = objtypesEnum.objtypeJctTransient Then
+            'Find Number of Parameters to Display
+            CountOfParams = 0
+            ' Junction transient AppDefault values must lie between 1 and the number of its parameters.
+            ReDim HoldParamIDList(UBound(JctTransOutputParams))
+            ReDim HoldUnitsList(UBound(JctTransOutputParams))
+            For i = 1 To UBound(JctTransOutputParams)
+                With JctTransOutputParams(i)
+                    If .AppDefault > 0 And .DisplayStatus >= 0 Then
+                        CountOfParams = CountOfParams + 1
+                        HoldParamIDList(.AppDefault) = i
+                        If .UsesUnits Then
+                            HoldUnitsList(.AppDefault) = UNITS.GetDefaultUnits(.UnitType, ParameterData.UnitSystem)
+                        Else
+                            HoldUnitsList(.AppDefault) = "None"
+                        End If
+                    End If
+                End With
+            Next i
+            'Assign Parameters to Arrays
+            ReDim LocalUDT.DisplayOrderJctTrans(0 To CountOfParams)
+            CountOfParams = 0
+            For i = 1 To UBound(JctTransOutputParams)
+                If HoldParamIDList(i) > 0 Then
+                    CountOfParams = CountOfParams + 1
+                    LocalUDT.DisplayOrderJctTrans(CountOfParams).ParamID = HoldParamIDList(i)
+                    LocalUDT.DisplayOrderJctTrans(CountOfParams).OutputDisplayUnits = HoldUnitsList(i)
+                    LocalUDT.DisplayOrderJctTrans(CountOfParams).GridColumn = 0
+                End If
+            Next i
+            LocalUDT.NumJctTransParamsUsed = CountOfParams
+            SetOutputParamDisplayStatus(JctTransOutputParams, UBound(JctTransOutputParams), LocalUDT.DisplayOrderJctTrans, LocalUDT.NumJctTransParamsUsed)
+        End If
 
 
         If OutputType = objtypesEnum.objtypeBoth Or OutputType = objtypesEnum.objtypePumpSummary Then
@@ -160,6 +228,40 @@ Partial Module COMPDATA
             Next
             LocalUDT.NumPumpSumParamsUsed = CountOfParams
             SetOutputParamDisplayStatus(PumpSumOutputParams, LocalUDT.NumPumpSumParams, LocalUDT.DisplayOrderPumpSum, LocalUDT.NumPumpSumParamsUsed)
+        End If
+        'PumpTrans
+        If OutputType = objtypesEnum.objtypeBoth Or OutputType = objtypesEnum.objtypePumpTransient Then
+            'Find Number of Parameters to Display
+            CountOfParams = 0
+            ' Pump transient AppDefault values must lie between 1 and the number of its parameters.
+            ReDim HoldParamIDList(UBound(PumpTransSumOutputParams))
+            ReDim HoldUnitsList(UBound(PumpTransSumOutputParams))
+            For i = 1 To UBound(PumpTransSumOutputParams)
+                With PumpTransSumOutputParams(i)
+                    If .AppDefault > 0 And .DisplayStatus >= 0 Then
+                        CountOfParams = CountOfParams + 1
+                        HoldParamIDList(.AppDefault) = i
+                        If .UsesUnits Then
+                            HoldUnitsList(.AppDefault) = UNITS.GetDefaultUnits(.UnitType, ParameterData.UnitSystem)
+                        Else
+                            HoldUnitsList(.AppDefault) = "None"
+                        End If
+                    End If
+                End With
+            Next i
+            'Assign Parameters to Arrays
+            ReDim LocalUDT.DisplayOrderPumpTrans(0 To CountOfParams)
+            CountOfParams = 0
+            For i = 1 To UBound(PumpTransSumOutputParams)
+                If HoldParamIDList(i) > 0 Then
+                    CountOfParams = CountOfParams + 1
+                    LocalUDT.DisplayOrderPumpTrans(CountOfParams).ParamID = HoldParamIDList(i)
+                    LocalUDT.DisplayOrderPumpTrans(CountOfParams).OutputDisplayUnits = HoldUnitsList(i)
+                    LocalUDT.DisplayOrderPumpTrans(CountOfParams).GridColumn = 0
+                End If
+            Next i
+            LocalUDT.NumPumpTransSumParamsUsed = CountOfParams
+            SetOutputParamDisplayStatus(PumpTransSumOutputParams, UBound(PumpTransSumOutputParams), LocalUDT.DisplayOrderPumpTrans, LocalUDT.NumPumpTransSumParamsUsed)
         End If
 
         If OutputType = objtypesEnum.objtypeBoth Or OutputType = objtypesEnum.objtypeValveSummary Then
@@ -201,6 +303,40 @@ Partial Module COMPDATA
             Next
             LocalUDT.NumValveSumParamsUsed = CountOfParams
             SetOutputParamDisplayStatus(ValveSumOutputParams, LocalUDT.NumValveSumParams, LocalUDT.DisplayOrderValveSum, LocalUDT.NumValveSumParamsUsed)
+        End If
+        'ValveTrans
+        If OutputType = objtypesEnum.objtypeBoth Or OutputType = objtypesEnum.objtypeValveTransient Then
+            'Find Number of Parameters to Display
+            CountOfParams = 0
+            ' Valve transient AppDefault values must lie between 1 and the number of its parameters.
+            ReDim HoldParamIDList(UBound(ValveTransSumOutputParams))
+            ReDim HoldUnitsList(UBound(ValveTransSumOutputParams))
+            For i = 1 To UBound(ValveTransSumOutputParams)
+                With ValveTransSumOutputParams(i)
+                    If .AppDefault > 0 And .DisplayStatus >= 0 Then
+                        CountOfParams = CountOfParams + 1
+                        HoldParamIDList(.AppDefault) = i
+                        If .UsesUnits Then
+                            HoldUnitsList(.AppDefault) = UNITS.GetDefaultUnits(.UnitType, ParameterData.UnitSystem)
+                        Else
+                            HoldUnitsList(.AppDefault) = "None"
+                        End If
+                    End If
+                End With
+            Next i
+            'Assign Parameters to Arrays
+            ReDim LocalUDT.DisplayOrderValveTrans(0 To CountOfParams)
+            CountOfParams = 0
+            For i = 1 To UBound(ValveTransSumOutputParams)
+                If HoldParamIDList(i) > 0 Then
+                    CountOfParams = CountOfParams + 1
+                    LocalUDT.DisplayOrderValveTrans(CountOfParams).ParamID = HoldParamIDList(i)
+                    LocalUDT.DisplayOrderValveTrans(CountOfParams).OutputDisplayUnits = HoldUnitsList(i)
+                    LocalUDT.DisplayOrderValveTrans(CountOfParams).GridColumn = 0
+                End If
+            Next i
+            LocalUDT.NumValveTransSumParamsUsed = CountOfParams
+            SetOutputParamDisplayStatus(ValveTransSumOutputParams, UBound(ValveTransSumOutputParams), LocalUDT.DisplayOrderValveTrans, LocalUDT.NumValveTransSumParamsUsed)
         End If
 
         'defaults for system hex summary table
@@ -244,6 +380,40 @@ Partial Module COMPDATA
             LocalUDT.NumHexSumParamsUsed = CountOfParams
             SetOutputParamDisplayStatus(HexSumOutputParams, LocalUDT.NumHexSumParams, LocalUDT.DisplayOrderHexSum, LocalUDT.NumHexSumParamsUsed)
         End If
+        'HexTrans
+        If OutputType = objtypesEnum.objtypeBoth Or OutputType = objtypesEnum.objtypeHexTransient Then
+            'Find Number of Parameters to Display
+            CountOfParams = 0
+            ' Heat exchanger transient AppDefault values must lie between 1 and the number of its parameters.
+            ReDim HoldParamIDList(UBound(HexTransSumOutputParams))
+            ReDim HoldUnitsList(UBound(HexTransSumOutputParams))
+            For i = 1 To UBound(HexTransSumOutputParams)
+                With HexTransSumOutputParams(i)
+                    If .AppDefault > 0 And .DisplayStatus >= 0 Then
+                        CountOfParams = CountOfParams + 1
+                        HoldParamIDList(.AppDefault) = i
+                        If .UsesUnits Then
+                            HoldUnitsList(.AppDefault) = UNITS.GetDefaultUnits(.UnitType, ParameterData.UnitSystem)
+                        Else
+                            HoldUnitsList(.AppDefault) = "None"
+                        End If
+                    End If
+                End With
+            Next i
+            'Assign Parameters to Arrays
+            ReDim LocalUDT.DisplayOrderHexTrans(0 To CountOfParams)
+            CountOfParams = 0
+            For i = 1 To UBound(HexTransSumOutputParams)
+                If HoldParamIDList(i) > 0 Then
+                    CountOfParams = CountOfParams + 1
+                    LocalUDT.DisplayOrderHexTrans(CountOfParams).ParamID = HoldParamIDList(i)
+                    LocalUDT.DisplayOrderHexTrans(CountOfParams).OutputDisplayUnits = HoldUnitsList(i)
+                    LocalUDT.DisplayOrderHexTrans(CountOfParams).GridColumn = 0
+                End If
+            Next i
+            LocalUDT.NumHexTransSumParamsUsed = CountOfParams
+            SetOutputParamDisplayStatus(HexTransSumOutputParams, UBound(HexTransSumOutputParams), LocalUDT.DisplayOrderHexTrans, LocalUDT.NumHexTransSumParamsUsed)
+        End If
 
 
         'Defaults for system tank summary table
@@ -285,6 +455,40 @@ Partial Module COMPDATA
             Next
             LocalUDT.NumTankSumParamsUsed = CountOfParams
             SetOutputParamDisplayStatus(TankSumOutputParams, LocalUDT.NumTankSumParams, LocalUDT.DisplayOrderTankSum, LocalUDT.NumTankSumParamsUsed)
+        End If
+        'TankTrans
+        If OutputType = objtypesEnum.objtypeBoth Or OutputType = objtypesEnum.objtypeTankTransient Then
+            'Find Number of Parameters to Display
+            CountOfParams = 0
+            ' Tank transient AppDefault values must lie between 1 and the number of its parameters.
+            ReDim HoldParamIDList(UBound(TankTransSumOutputParams))
+            ReDim HoldUnitsList(UBound(TankTransSumOutputParams))
+            For i = 1 To UBound(TankTransSumOutputParams)
+                With TankTransSumOutputParams(i)
+                    If .AppDefault > 0 And .DisplayStatus >= 0 Then
+                        CountOfParams = CountOfParams + 1
+                        HoldParamIDList(.AppDefault) = i
+                        If .UsesUnits Then
+                            HoldUnitsList(.AppDefault) = UNITS.GetDefaultUnits(.UnitType, ParameterData.UnitSystem)
+                        Else
+                            HoldUnitsList(.AppDefault) = "None"
+                        End If
+                    End If
+                End With
+            Next i
+            'Assign Parameters to Arrays
+            ReDim LocalUDT.DisplayOrderTankTrans(0 To CountOfParams)
+            CountOfParams = 0
+            For i = 1 To UBound(TankTransSumOutputParams)
+                If HoldParamIDList(i) > 0 Then
+                    CountOfParams = CountOfParams + 1
+                    LocalUDT.DisplayOrderTankTrans(CountOfParams).ParamID = HoldParamIDList(i)
+                    LocalUDT.DisplayOrderTankTrans(CountOfParams).OutputDisplayUnits = HoldUnitsList(i)
+                    LocalUDT.DisplayOrderTankTrans(CountOfParams).GridColumn = 0
+                End If
+            Next i
+            LocalUDT.NumTankTransSumParamsUsed = CountOfParams
+            SetOutputParamDisplayStatus(TankTransSumOutputParams, UBound(TankTransSumOutputParams), LocalUDT.DisplayOrderTankTrans, LocalUDT.NumTankTransSumParamsUsed)
         End If
 
         'Defaults for optimization results table

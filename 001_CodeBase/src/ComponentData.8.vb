@@ -4,7 +4,7 @@ Option Explicit On
 Partial Module ComponentData
 
     ''' <summary>
-    ''' Fills the default column order and units for one output table, or for all 15 when OutputType
+    ''' Fills the default column order and units for one output table, or for all of them when OutputType
     ''' is objtypeBoth. The general settings at the end are written only for objtypeBoth with
     ''' LoadGeneral set. ParameterData and TransientControl must already be loaded, because they are
     ''' read here.
@@ -116,74 +116,6 @@ Partial Module ComponentData
             LocalUDT.NumJctParamsUsed = NumParam
             SetOutputParamDisplayStatus(JctOutputParams, 69, LocalUDT.DisplayOrderJct, LocalUDT.NumJctParamsUsed)
         End If
-        'PipeTrans
-        If OutputType = objtypesEnum.objtypeBoth Or OutputType = objtypesEnum.objtypePipeTransient Then
-            'Find Number of Parameters to Display
-            NumParam = 0
-            ' Pipe transient AppDefault values must lie between 1 and 53.
-            ReDim ParamID(0 To 53)
-            ReDim Units(0 To 53)
-            For i = 1 To 53
-                With PipeTransOutputParams(i)
-                    If .AppDefault > 0 And .DisplayStatus >= 0 Then
-                        NumParam = NumParam + 1
-                        ParamID(.AppDefault) = i
-                        If .UsesUnits Then
-                            Units(.AppDefault) = GetDefaultUnits(.UnitType, ParameterData.UnitSystem, ParameterData.SIDefault)
-                        Else
-                            Units(.AppDefault) = "None"
-                        End If
-                    End If
-                End With
-            Next i
-            'Assign Parameters to Arrays
-            ReDim LocalUDT.DisplayOrderPipeTrans(0 To NumParam)
-            NumParam = 0
-            For i = 1 To 53
-                If ParamID(i) > 0 Then
-                    NumParam = NumParam + 1
-                    LocalUDT.DisplayOrderPipeTrans(NumParam).ParamID = ParamID(i)
-                    LocalUDT.DisplayOrderPipeTrans(NumParam).OutputDisplayUnits = Units(i)
-                    LocalUDT.DisplayOrderPipeTrans(NumParam).GridColumn = 0
-                End If
-            Next i
-            LocalUDT.NumPipeTransParamsUsed = NumParam
-            SetOutputParamDisplayStatus(PipeTransOutputParams, 53, LocalUDT.DisplayOrderPipeTrans, LocalUDT.NumPipeTransParamsUsed)
-        End If
-        'JctTrans
-        If OutputType = objtypesEnum.objtypeBoth Or OutputType = objtypesEnum.objtypeJctTransient Then
-            'Find Number of Parameters to Display
-            NumParam = 0
-            ' Junction transient AppDefault values must lie between 1 and 69.
-            ReDim ParamID(0 To 69)
-            ReDim Units(0 To 69)
-            For i = 1 To 69
-                With JctTransOutputParams(i)
-                    If .AppDefault > 0 And .DisplayStatus >= 0 Then
-                        NumParam = NumParam + 1
-                        ParamID(.AppDefault) = i
-                        If .UsesUnits Then
-                            Units(.AppDefault) = GetDefaultUnits(.UnitType, ParameterData.UnitSystem, ParameterData.SIDefault)
-                        Else
-                            Units(.AppDefault) = "None"
-                        End If
-                    End If
-                End With
-            Next i
-            'Assign Parameters to Arrays
-            ReDim LocalUDT.DisplayOrderJctTrans(0 To NumParam)
-            NumParam = 0
-            For i = 1 To 69
-                If ParamID(i) > 0 Then
-                    NumParam = NumParam + 1
-                    LocalUDT.DisplayOrderJctTrans(NumParam).ParamID = ParamID(i)
-                    LocalUDT.DisplayOrderJctTrans(NumParam).OutputDisplayUnits = Units(i)
-                    LocalUDT.DisplayOrderJctTrans(NumParam).GridColumn = 0
-                End If
-            Next i
-            LocalUDT.NumJctTransParamsUsed = NumParam
-            SetOutputParamDisplayStatus(JctTransOutputParams, 69, LocalUDT.DisplayOrderJctTrans, LocalUDT.NumJctTransParamsUsed)
-        End If
         'Pump
         If OutputType = objtypesEnum.objtypeBoth Or OutputType = objtypesEnum.objtypePumpSummary Then
             'Find Number of Parameters to Display
@@ -217,40 +149,6 @@ Partial Module ComponentData
             Next i
             LocalUDT.NumPumpSumParamsUsed = NumParam
             SetOutputParamDisplayStatus(PumpSumOutputParams, 55, LocalUDT.DisplayOrderPumpSum, LocalUDT.NumPumpSumParamsUsed)
-        End If
-        'PumpTrans
-        If OutputType = objtypesEnum.objtypeBoth Or OutputType = objtypesEnum.objtypePumpTransient Then
-            'Find Number of Parameters to Display
-            NumParam = 0
-            ' Pump transient AppDefault values must lie between 1 and 55.
-            ReDim ParamID(0 To 55)
-            ReDim Units(0 To 55)
-            For i = 1 To 55
-                With PumpTransSumOutputParams(i)
-                    If .AppDefault > 0 And .DisplayStatus >= 0 Then
-                        NumParam = NumParam + 1
-                        ParamID(.AppDefault) = i
-                        If .UsesUnits Then
-                            Units(.AppDefault) = GetDefaultUnits(.UnitType, ParameterData.UnitSystem, ParameterData.SIDefault)
-                        Else
-                            Units(.AppDefault) = "None"
-                        End If
-                    End If
-                End With
-            Next i
-            'Assign Parameters to Arrays
-            ReDim LocalUDT.DisplayOrderPumpTrans(0 To NumParam)
-            NumParam = 0
-            For i = 1 To 55
-                If ParamID(i) > 0 Then
-                    NumParam = NumParam + 1
-                    LocalUDT.DisplayOrderPumpTrans(NumParam).ParamID = ParamID(i)
-                    LocalUDT.DisplayOrderPumpTrans(NumParam).OutputDisplayUnits = Units(i)
-                    LocalUDT.DisplayOrderPumpTrans(NumParam).GridColumn = 0
-                End If
-            Next i
-            LocalUDT.NumPumpTransSumParamsUsed = NumParam
-            SetOutputParamDisplayStatus(PumpTransSumOutputParams, 55, LocalUDT.DisplayOrderPumpTrans, LocalUDT.NumPumpTransSumParamsUsed)
         End If
         'Valve
         If OutputType = objtypesEnum.objtypeBoth Or OutputType = objtypesEnum.objtypeValveSummary Then
@@ -286,40 +184,6 @@ Partial Module ComponentData
             LocalUDT.NumValveSumParamsUsed = NumParam
             SetOutputParamDisplayStatus(ValveSumOutputParams, 26, LocalUDT.DisplayOrderValveSum, LocalUDT.NumValveSumParamsUsed)
         End If
-        'ValveTrans
-        If OutputType = objtypesEnum.objtypeBoth Or OutputType = objtypesEnum.objtypeValveTransient Then
-            'Find Number of Parameters to Display
-            NumParam = 0
-            ' Valve transient AppDefault values must lie between 1 and 26.
-            ReDim ParamID(0 To 26)
-            ReDim Units(0 To 26)
-            For i = 1 To 26
-                With ValveTransSumOutputParams(i)
-                    If .AppDefault > 0 And .DisplayStatus >= 0 Then
-                        NumParam = NumParam + 1
-                        ParamID(.AppDefault) = i
-                        If .UsesUnits Then
-                            Units(.AppDefault) = GetDefaultUnits(.UnitType, ParameterData.UnitSystem, ParameterData.SIDefault)
-                        Else
-                            Units(.AppDefault) = "None"
-                        End If
-                    End If
-                End With
-            Next i
-            'Assign Parameters to Arrays
-            ReDim LocalUDT.DisplayOrderValveTrans(0 To NumParam)
-            NumParam = 0
-            For i = 1 To 26
-                If ParamID(i) > 0 Then
-                    NumParam = NumParam + 1
-                    LocalUDT.DisplayOrderValveTrans(NumParam).ParamID = ParamID(i)
-                    LocalUDT.DisplayOrderValveTrans(NumParam).OutputDisplayUnits = Units(i)
-                    LocalUDT.DisplayOrderValveTrans(NumParam).GridColumn = 0
-                End If
-            Next i
-            LocalUDT.NumValveTransSumParamsUsed = NumParam
-            SetOutputParamDisplayStatus(ValveTransSumOutputParams, 26, LocalUDT.DisplayOrderValveTrans, LocalUDT.NumValveTransSumParamsUsed)
-        End If
         'Hex
         If OutputType = objtypesEnum.objtypeBoth Or OutputType = objtypesEnum.objtypeHexSummary Then
             'Find Number of Parameters to Display
@@ -353,40 +217,6 @@ Partial Module ComponentData
             Next i
             LocalUDT.NumHexSumParamsUsed = NumParam
             SetOutputParamDisplayStatus(HexSumOutputParams, 22, LocalUDT.DisplayOrderHexSum, LocalUDT.NumHexSumParamsUsed)
-        End If
-        'HexTrans
-        If OutputType = objtypesEnum.objtypeBoth Or OutputType = objtypesEnum.objtypeHexTransient Then
-            'Find Number of Parameters to Display
-            NumParam = 0
-            ' Heat exchanger transient AppDefault values must lie between 1 and 22.
-            ReDim ParamID(0 To 22)
-            ReDim Units(0 To 22)
-            For i = 1 To 22
-                With HexTransSumOutputParams(i)
-                    If .AppDefault > 0 And .DisplayStatus >= 0 Then
-                        NumParam = NumParam + 1
-                        ParamID(.AppDefault) = i
-                        If .UsesUnits Then
-                            Units(.AppDefault) = GetDefaultUnits(.UnitType, ParameterData.UnitSystem, ParameterData.SIDefault)
-                        Else
-                            Units(.AppDefault) = "None"
-                        End If
-                    End If
-                End With
-            Next i
-            'Assign Parameters to Arrays
-            ReDim LocalUDT.DisplayOrderHexTrans(0 To NumParam)
-            NumParam = 0
-            For i = 1 To 22
-                If ParamID(i) > 0 Then
-                    NumParam = NumParam + 1
-                    LocalUDT.DisplayOrderHexTrans(NumParam).ParamID = ParamID(i)
-                    LocalUDT.DisplayOrderHexTrans(NumParam).OutputDisplayUnits = Units(i)
-                    LocalUDT.DisplayOrderHexTrans(NumParam).GridColumn = 0
-                End If
-            Next i
-            LocalUDT.NumHexTransSumParamsUsed = NumParam
-            SetOutputParamDisplayStatus(HexTransSumOutputParams, 22, LocalUDT.DisplayOrderHexTrans, LocalUDT.NumHexTransSumParamsUsed)
         End If
 
         'Tank
@@ -422,40 +252,6 @@ Partial Module ComponentData
             Next i
             LocalUDT.NumTankSumParamsUsed = NumParam
             SetOutputParamDisplayStatus(TankSumOutputParams, 16, LocalUDT.DisplayOrderTankSum, LocalUDT.NumTankSumParamsUsed)
-        End If
-        'TankTrans
-        If OutputType = objtypesEnum.objtypeBoth Or OutputType = objtypesEnum.objtypeTankTransient Then
-            'Find Number of Parameters to Display
-            NumParam = 0
-            ' Tank transient AppDefault values must lie between 1 and 16.
-            ReDim ParamID(0 To 16)
-            ReDim Units(0 To 16)
-            For i = 1 To 16
-                With TankTransSumOutputParams(i)
-                    If .AppDefault > 0 And .DisplayStatus >= 0 Then
-                        NumParam = NumParam + 1
-                        ParamID(.AppDefault) = i
-                        If .UsesUnits Then
-                            Units(.AppDefault) = GetDefaultUnits(.UnitType, ParameterData.UnitSystem, ParameterData.SIDefault)
-                        Else
-                            Units(.AppDefault) = "None"
-                        End If
-                    End If
-                End With
-            Next i
-            'Assign Parameters to Arrays
-            ReDim LocalUDT.DisplayOrderTankTrans(0 To NumParam)
-            NumParam = 0
-            For i = 1 To 16
-                If ParamID(i) > 0 Then
-                    NumParam = NumParam + 1
-                    LocalUDT.DisplayOrderTankTrans(NumParam).ParamID = ParamID(i)
-                    LocalUDT.DisplayOrderTankTrans(NumParam).OutputDisplayUnits = Units(i)
-                    LocalUDT.DisplayOrderTankTrans(NumParam).GridColumn = 0
-                End If
-            Next i
-            LocalUDT.NumTankTransSumParamsUsed = NumParam
-            SetOutputParamDisplayStatus(TankTransSumOutputParams, 16, LocalUDT.DisplayOrderTankTrans, LocalUDT.NumTankTransSumParamsUsed)
         End If
       
         'PipeOpt

@@ -518,12 +518,14 @@ Public Class GraphOutputTests
     End Sub
 
     ' A time simulation of the two-pressure model (pipe 0.01 ft across, J1 falling from 20 psia at
-    ' 0 s to 16 psia at 1 s, steps of 0.5 s), then Velocity Inlet added to the Pipe Transient list.
+    ' 0 s to 16 psia at 1 s, steps of 0.5 s), then OK in the Output Control: the transient tables
+    ' show their default columns (those of the pipe and junction tables), Vel. In among them.
     ' Hand (steady laminar isothermal flow at each step, TransientTests): mdot = gc pi D^4 (P1^2 -
     ' P2^2) / (256 mu R T L) = 4.3893E-5, 2.5755E-5 and 9.5252E-6 lbm/s; V = mdot R T / (P1 A), A =
-    ' 7.854E-5 ft2: 5.4631, 3.5616 and 1.4819 ft/s at 0, 0.5 and 1 s.
+    ' 7.854E-5 ft2: 5.4631, 3.5616 and 1.4819 ft/s at 0, 0.5 and 1 s; into J2 at 14.7 psia 7.4327
+    ' ft/s at 0 s, so its T Static In = 68 - V^2 / (2 cp gc J) = 68 - 55.245 / 12016 = 67.9954 F.
     <Fact>
-    Public Sub TimeSimulationShowsThePipeTransientAndMaxMinTables()
+    Public Sub TimeSimulationShowsTheTransientTablesWithTheirDefaultColumns()
         BuildTwoPressureModel(20, 68, 1000, 0.01)
         With JctObj(JctIndexFromTag(1)).JPresKnown
             .ClearAllTransientData(0)
@@ -541,10 +543,7 @@ Public Class GraphOutputTests
                                                    End Sub)
             FORMMDI.MNU_AnalysisTime()
             FORMMDI.MNU_AnalysisRun()
-            Dialogs.Answer(Of OutputPreferenceForm)(Sub(frm)
-                                                        AddOutputParams(frm, "ot31", "Velocity Inlet")
-                                                        frm.BTN_OK.PerformClick()
-                                                    End Sub)
+            Dialogs.Answer(Of OutputPreferenceForm)(Sub(frm) frm.BTN_OK.PerformClick())
             FORMMDI.MNU_AnalysisOutput()
         Finally
             XTSEnabled = False
@@ -554,19 +553,25 @@ Public Class GraphOutputTests
         Assert.Equal("Time: 1 seconds", FORMOutput.LBL_TimeStep.Text)
         Dim Hand() As Double = {5.4631, 3.5616, 1.4819}
         With FORMOutput.GRD_TransientPipeOutput
-            Assert.Equal("Vel. In" & vbCrLf & "(feet/sec)", .TextMatrix(0, 1))
+            Dim Col As Integer = ColumnOf(FORMOutput.GRD_TransientPipeOutput, "Vel. In")
+            Assert.Equal("Vel. In" & vbCrLf & "(feet/sec)", .TextMatrix(0, Col))
             Assert.Equal(4, .Rows)
             For r As Integer = 1 To 3
-                Assert.InRange(CDbl(.TextMatrix(r, 1)), Hand(r - 1) * 0.99, Hand(r - 1) * 1.01)
+                Assert.InRange(CDbl(.TextMatrix(r, Col)), Hand(r - 1) * 0.99, Hand(r - 1) * 1.01)
             Next
         End With
         With FORMOutput.GRD_TransientPipeMaxMin
-            Assert.InRange(CDbl(.TextMatrix(1, 1)), Hand(0) * 0.99, Hand(0) * 1.01)
-            Assert.Equal("0 seconds", .TextMatrix(1, 2))
-            Assert.InRange(CDbl(.TextMatrix(1, 4)), Hand(2) * 0.99, Hand(2) * 1.01)
-            Assert.Equal("1 seconds", .TextMatrix(1, 5))
+            Dim Col As Integer = ColumnOf(FORMOutput.GRD_TransientPipeMaxMin, "Max Vel. In")
+            Assert.InRange(CDbl(.TextMatrix(1, Col)), Hand(0) * 0.99, Hand(0) * 1.01)
+            Assert.Equal("0 seconds", .TextMatrix(1, Col + 1))
+            Assert.InRange(CDbl(.TextMatrix(1, Col + 3)), Hand(2) * 0.99, Hand(2) * 1.01)
+            Assert.Equal("1 seconds", .TextMatrix(1, Col + 4))
         End With
-        Assert.Equal(7, FORMOutput.GRD_JunctionTransient.Rows)
+        With FORMOutput.GRD_JunctionTransient
+            Assert.Equal(7, .Rows)
+            Assert.Equal("2 (0 seconds)", .TextMatrix(4, 0))
+            Assert.InRange(CDbl(.TextMatrix(4, ColumnOf(FORMOutput.GRD_JunctionTransient, "T Static In"))), 67.9954 - 0.0003, 67.9954 + 0.0003)
+        End With
     End Sub
 
     ' J1 (20 psia, 68 deg. F) - pipe 1 - orifice J2 (its window: K 5, flow area 0.0039270 ft2, half
