@@ -109,7 +109,7 @@ End Sub
 
 
 		Call GetJctOutputVars(OutputsToGet, i, sNewUnits, -1, True, AllTimeSteps, bOpenedMultiScenFiles, 3)
-		Call Find_MaxMin_AbsoluteValues_In_Array(OutputsToGet, NumberOfPipes, mnOutputMin, mnOutputMax)
+		Call Find_MaxMin_AbsoluteValues_In_Array(OutputsToGet, NumberOfPipes, mnOutputMax, mnOutputMin)
 
 
 		' Grid 0's Row serves as a write cursor. It is set to the header row here and advanced by
@@ -240,7 +240,7 @@ End Sub
 		Dim OutputsToGet(NumberOfPipes) As Double
 		
 		Call GetPipeOutputVars(OutputsToGet, i, sNewUnits, -1, False, True, AllTimeSteps, bOpenedMultiScenFiles, 3)
-		Call Find_MaxMin_AbsoluteValues_In_Array(OutputsToGet, NumberOfPipes, mnOutputMin, mnOutputMax)
+		Call Find_MaxMin_AbsoluteValues_In_Array(OutputsToGet, NumberOfPipes, mnOutputMax, mnOutputMin)
 		
 		With FORMOutput.GRD_PipeOutput
 			For nRowData = 1 To NumberOfPipes
@@ -448,7 +448,7 @@ End Sub
             End Select
             ' The range is found on each pass, so in transient summaries each saved time step is
             ' formatted against its own minimum and maximum.
-            Call Find_MaxMin_AbsoluteValues_In_Array(OutputsToGet, iFinalIndex1, mnOutputMin, mnOutputMax)
+            Call Find_MaxMin_AbsoluteValues_In_Array(OutputsToGet, iFinalIndex1, mnOutputMax, mnOutputMin)
 
             With FORMOutput.GRDLST_Summary(Me.SummaryGridIndex)
                 For nIndex1 = 1 To iFinalIndex1
@@ -712,7 +712,7 @@ End Sub
                     AraysOutputsToGet(nPipeIndex(i)) = -1.0E+30
                 Next i
 
-                Call Find_MaxMin_AbsoluteValues_In_Array(AraysOutputsToGet, MaxPipeIndex, mnOutputMin, mnOutputMax)
+                Call Find_MaxMin_AbsoluteValues_In_Array(AraysOutputsToGet, MaxPipeIndex, mnOutputMax, mnOutputMin)
                 rowIndex = 0
                 For i = 1 To MaxPipeIndex
                     nObj = PipeIndexFromRow(i)
@@ -820,7 +820,7 @@ End Sub
                 For j = 1 To nPipeCount
                     JunctionOutput(nPipeIndex(j)) = -1.0E+30
                 Next j
-                Call Find_MaxMin_AbsoluteValues_In_Array(JunctionOutput, MaxJctIndex, mnOutputMin, mnOutputMax)
+                Call Find_MaxMin_AbsoluteValues_In_Array(JunctionOutput, MaxJctIndex, mnOutputMax, mnOutputMin)
 
                 ir = 0
                 For ix = 1 To MaxJctIndex
@@ -946,7 +946,7 @@ End Sub
                 End Select
             Next nRowData
 
-            Call Find_MaxMin_AbsoluteValues_In_Array(OutputsToGet, NumberOfPipes, mnOutputMin, mnOutputMax)
+            Call Find_MaxMin_AbsoluteValues_In_Array(OutputsToGet, NumberOfPipes, mnOutputMax, mnOutputMin)
             For nRowData = 1 To NumberOfPipes
                 If OutputsToGet(nRowData) > GetSpecialOutputFlags(0, True) Then
                     .TextMatrix(nRowData, nLastDisplayCol) = (FormattedNumber(OutputsToGet(nRowData), mnOutputMin, mnOutputMax, COMPDATA.OutputData.Digits))
@@ -1041,7 +1041,7 @@ End Sub
                 End Select
             Next nRowData
 
-            Call Find_MaxMin_AbsoluteValues_In_Array(OutputsToGet, NumberOfPipes, mnOutputMin, mnOutputMax)
+            Call Find_MaxMin_AbsoluteValues_In_Array(OutputsToGet, NumberOfPipes, mnOutputMax, mnOutputMin)
 
             For nRowData = 1 To NumberOfPipes
                 .Row = nRowData
@@ -1132,7 +1132,7 @@ End Sub
                 End Select
             Next nRowData
 
-            Call Find_MaxMin_AbsoluteValues_In_Array(OutputsToGet, NumberOfPipes, mnOutputMin, mnOutputMax)
+            Call Find_MaxMin_AbsoluteValues_In_Array(OutputsToGet, NumberOfPipes, mnOutputMax, mnOutputMin)
 
             For nRowData = 1 To NumberOfPipes
                 .Row = nRowData
