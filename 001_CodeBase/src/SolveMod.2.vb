@@ -120,7 +120,7 @@ Partial Module SolveMod
                 Case PipeOutputParameters.OUT_PIPE_TO_IN : Kind = ValueKindEnum.kTemperature : Return .TStag1
                 Case PipeOutputParameters.OUT_PIPE_TO_OUT : Kind = ValueKindEnum.kTemperature : Return .TStag2
                 Case PipeOutputParameters.OUT_PIPE_TO_AVG : Kind = ValueKindEnum.kTemperature : Return (.TStag1 + .TStag2) / 2
-                Case PipeOutputParameters.OUT_PIPE_DTO : Kind = ValueKindEnum.kTempDiff : Return .TStag2 - .TStag1
+                Case PipeOutputParameters.OUT_PIPE_DTO : Kind = ValueKindEnum.kTempDiff : Return .TStag1 - .TStag2
                 Case PipeOutputParameters.OUT_PIPE_ENTH_IN : Kind = ValueKindEnum.kEnthalpy : Return Cp * .TStatic1
                 Case PipeOutputParameters.OUT_PIPE_ENTH_OUT : Kind = ValueKindEnum.kEnthalpy : Return Cp * .TStatic2
                 Case PipeOutputParameters.OUT_PIPE_ENTH_AVG : Kind = ValueKindEnum.kEnthalpy : Return Cp * (.TStatic1 + .TStatic2) / 2
