@@ -231,6 +231,8 @@ Partial Friend Class OutputPreferenceForm
         ' changed here.
         ReDim TempDelta(TempNumDeltas)
 
+        ' The list shows its entries once bound, as Clear All binds it.
+        LST_Deltas.BindStart()
         For J = 1 To NumJctDeltas
             TempDelta(J).DeltaType = JctDeltas(J).DeltaType
             TempDelta(J).JctDeltaUnits = JctDeltas(J).JctDeltaUnits
@@ -239,6 +241,7 @@ Partial Friend Class OutputPreferenceForm
             ' Each list entry carries its delta type as its value.
             LST_Deltas.AFTListAdd(BuildDeltaString(J), TempDelta(J).DeltaType)
         Next
+        LST_Deltas.BindEnd()
 
         ' A scroll bar's Value can reach at most Maximum - LargeChange + 1, so this makes the last
         ' reachable value equal the last list index. For example, 5 items with LargeChange 3 give

@@ -491,7 +491,7 @@ BTN_AppDefaults_Click_Error:
 
     ''' <summary>
     ''' The list text of junction delta J (0 is the scratch entry of a new delta): the parameter,
-    ''' its units and the two junctions, each marked inlet (positive index) or outlet (negative).
+    ''' its units and the two junctions, each marked inlet (positive number) or outlet (negative).
     ''' </summary>
     Private Function BuildDeltaString(ByVal J As Integer) As String
         Dim Result As String
@@ -500,9 +500,9 @@ BTN_AppDefaults_Click_Error:
             Result = ""
             If CMB_Parameters.AFTListGetIndex(.DeltaType) >= 0 Then Result = CMB_Parameters.AFTList(CMB_Parameters.AFTListGetIndex(.DeltaType)).Name
             If UnitsExist(.JctDeltaUnits) Then Result = Result & " (" & .JctDeltaUnits & ")"
-            Result = Result & ": J" & ToSTR(JctObj(System.Math.Abs(.UpJct)).Number)
+            Result = Result & ": J" & ToSTR(System.Math.Abs(.UpJct))
             If .UpJct > 0 Then Result = Result & " Inlet" Else Result = Result & " Outlet"
-            Result = Result & " - J" & ToSTR(JctObj(System.Math.Abs(.DownJct)).Number)
+            Result = Result & " - J" & ToSTR(System.Math.Abs(.DownJct))
             If .DownJct > 0 Then Result = Result & " Inlet" Else Result = Result & " Outlet"
         End With
         Return Result
@@ -520,8 +520,8 @@ BTN_AppDefaults_Click_Error:
 
         Kept = 0
         For J = 1 To NumJctDeltas
-            Up = System.Math.Abs(JctDeltas(J).UpJct)
-            Down = System.Math.Abs(JctDeltas(J).DownJct)
+            Up = JctIndexFromTag(System.Math.Abs(JctDeltas(J).UpJct))
+            Down = JctIndexFromTag(System.Math.Abs(JctDeltas(J).DownJct))
             If Up >= 1 And Up <= MaxJctIndex And Down >= 1 And Down <= MaxJctIndex Then
                 If JctObj(Up) IsNot Nothing And JctObj(Down) IsNot Nothing Then
                     Kept = Kept + 1

@@ -95,6 +95,8 @@ Partial Friend Class OutputPreferenceForm
 		Call Load_NumDecPlace_Box()
 		Call Load_UnitStyle_Box()
 		If XTSEnabled Then Call LoadTimeFormats()
+		' Before LoadOutputData, whose junction delta list names each delta's parameter from it.
+		Load_DeltaParams()
 
 		BTN_AppDefaults.Text = Trim(AppName) & " &Default"
 
@@ -122,8 +124,7 @@ Partial Friend Class OutputPreferenceForm
 			SelectJcts()
 		End If
 
-		' The upstream and downstream lists and the parameter combo are only filled below this
-		' level.
+		' The upstream and downstream lists are only filled below this level.
 		If ComplexityLevel >= 100 Then
 			TAB_JctDeltas.TabVisible = False
 		Else
@@ -133,7 +134,6 @@ Partial Friend Class OutputPreferenceForm
 
 			'outlet junction
 			LoadJctsIntoList(LST_JctList_Downstream, 0, False, 0, False, False, True, False)
-			Load_DeltaParams()
 
 		End If
 

@@ -638,4 +638,42 @@ Public Class GraphOutputTests
         Assert.InRange(CDbl(Cell(Jcts, 3, "T Stag. Inlet")), 68 - 0.05, 68 + 0.05)
     End Sub
 
+    ' The two-pressure model (J1 20 psia, J2 14.7 psia) with J2 renumbered 7 in its window, run;
+    ' the Output Control's Junction Deltas: Stag. Pressure (psid) at J1's inlet less J7's inlet.
+    ' Opened again, the Output Control keeps the delta and lists it under the junctions' numbers,
+    ' and the general list gives it as 20 - 14.7 = 5.3 psid by hand.
+    <Fact>
+    Public Sub JunctionDeltaOfARenumberedJunction()
+        BuildTwoPressureModel(20)
+        Dialogs.Answer(Of PressureJctForm)(Sub(f)
+                                               f.TXT_JctNumber.Text = "7"
+                                               f.BTN_OK.PerformClick()
+                                           End Sub)
+        FORMWorkspace.WorkspaceJctIndex = JctIndexFromTag(2)
+        OpenSpecWindow()
+        FORMMDI.MNU_AnalysisRun()
+        Dim Listed As String = Nothing
+        Dialogs.Answer(Of OutputPreferenceForm)(Sub(frm)
+                                                    frm.TAB_Output.SelectedTab = frm.TAB_JctDeltas
+                                                    frm.CMB_Parameters.SelectedIndex = frm.CMB_Parameters.AFTListGetIndex(JctOutputParameters.OUT_JCT_PO_IN)
+                                                    Change_ComboBox_ListIndex(frm.CMB_Units, "psid", False, False, False)
+                                                    frm.LST_JctList_Upstream.SelectedIndex = frm.LST_JctList_Upstream.AFTListGetIndex(JctIndexFromTag(1))
+                                                    frm.LST_JctList_Downstream.SelectedIndex = frm.LST_JctList_Downstream.AFTListGetIndex(JctIndexFromTag(7))
+                                                    frm.OPT_Inlet_Upstream.Checked = True
+                                                    frm.OPT_Inlet_Downstream.Checked = True
+                                                    frm.BTN_AddDelta.PerformClick()
+                                                    frm.BTN_OK.PerformClick()
+                                                End Sub)
+        FORMMDI.MNU_AnalysisOutput()
+        Dialogs.Answer(Of OutputPreferenceForm)(Sub(frm)
+                                                    Listed = String.Join(";", frm.LST_Deltas.Items.Cast(Of Object).Select(Function(i) frm.LST_Deltas.GetItemText(i)))
+                                                    frm.BTN_OK.PerformClick()
+                                                End Sub)
+        FORMMDI.MNU_AnalysisOutput()
+        Assert.Empty(Dialogs.Messages)
+        Assert.Equal("Stag. Pressure (psid): J1 Inlet - J7 Inlet", Listed)
+        Dim Line As String = FORMOutput.LST_GeneralOutput.Items.Cast(Of Object).Select(Function(i) i.ToString()).Single(Function(l) l.StartsWith("P Stag. In J1 - P Stag. In J7= "))
+        Assert.Equal(5.3, CDbl(Line.Split("="c)(1).Trim().Split(" "c)(0)), 3)
+    End Sub
+
 End Class
