@@ -356,14 +356,17 @@ Partial Public Class MDI_Form
     ''' <summary>
     ''' Results to initial guesses, the converse of Clear Initial: each pipe's initial flow is its
     ''' mass flow and each junction's initial pressure its stagnation pressure, as the output
-    ''' window shows them (at its time step after a time simulation).
+    ''' window shows them (at its time step after a time simulation); with the Output Control's
+    ''' Transfer Valve State ticked, each check, relief and control valve's state its state there.
     ''' </summary>
     Public Sub MNU_EditTransfer()
         Dim Flows() As Double = Nothing
         Dim Pressures() As Double = Nothing
+        Dim States() As String = Nothing
         If OutputData.IsThereOutput = 0 Then Exit Sub
         GetPipeOutputVars(Flows, PipeOutputParameters.OUT_PIPE_MDOT, "lbm/sec", -1, False, True, OutputTimeStep)
         GetJctOutputVars(Pressures, JctOutputParameters.OUT_JCT_PO_IN, "psia", -1, True, OutputTimeStep)
+        GetJctInputVars(States, JctOutputParameters.OUT_JCT_STATUS, -1, OutputTimeStep)
         For p As Integer = 1 To MaxPipeIndex
             If PipeObj(p) Is Nothing Then Continue For
             PipeObj(p).InitialFlowType = FlowTypeEnum.TYPE_MASSFLOW
@@ -375,6 +378,9 @@ Partial Public Class MDI_Form
             JctObj(j).InitialPressureType = 1
             JctObj(j).InitialPressure = Pressures(j)
             JctObj(j).InitialPressureUnits = "psia"
+            If OutputData.XferValveState <> 0 And {JunctionTypeEnum.CHECK_VALVE, JunctionTypeEnum.RELIEF_VALVE, JunctionTypeEnum.CONTROL_VALVE}.Contains(CType(JctObj(j).JctType, JunctionTypeEnum)) Then
+                JctObj(j).PutJctState(If(States(j) = "Closed", jctstatusEnum.jctstatusClosed, jctstatusEnum.jctstatusOpen))
+            End If
         Next j
     End Sub
 
@@ -732,6 +738,8 @@ Partial Public Class MDI_Form
         If ErrorFlag Then Exit Sub
         SolveMod.ViewResults(False, False, True, -1)
         SetActiveForm(FORMOutput)
+        ' The Output Control's Transfer Results to Initial When Done.
+        If OutputData.AutoTransfer <> 0 Then MNU_EditTransfer()
     End Sub
 
 #End Region

@@ -574,21 +574,12 @@ Public Class GraphOutputTests
         End With
     End Sub
 
-    ' J1 (20 psia, 68 deg. F) - pipe 1 - orifice J2 (its window: K 5, flow area 0.0039270 ft2, half
-    ' the pipe's) - pipe 2 - J3 (14.7 psia, 100 deg. F); pipes of 50 ft and 0.1 ft (A 0.0078540 ft2),
-    ' air. Hand (isothermal pipes, Colebrook, mu 1.2185E-5 lbm/ft-s, R 53.353, k 1.4, the orifice's
-    ' dP = K (mdot/A)^2 / (2 rho1 gc), bisection on its inlet pressure): 0.10843 lbm/s, the orifice
-    ' at 18.108 psia, pipe 1 f 0.01753. Isentropic static states, mdot = A P0 (k gc/(R T0))^0.5 M
-    ' (1 + 0.2 M^2)^-3: pipe 1's inlet M 0.12090, 66.462 deg. F, 19.797 psia, v = R T/P = 9.8469
-    ' ft3/lbm, its outlet 525.788 R, so dT static 0.3443 deg. F; flow energy mdot cp T0 = 0.10843 x
-    ' 0.23997 x 527.67 = 13.730 Btu/s; the orifice's flow area M 0.27712, V 309.69 ft/s; its
-    ' equivalent length K D / f = 5 x 0.1 / 0.01753 = 28.52 ft. Adiabatic pipes: the gas reaches J3
-    ' at 68 deg. F.
-    <Fact>
-    Public Sub JunctionTextAndComputedColumnsOfThePipeAndJunctionTables()
+    ' J1 (20 psia, 68 deg. F) - pipe 1 - J2 of type MiddleType - pipe 2 - J3 (14.7 psia, 100 deg.
+    ' F); pipes of 50 ft and 0.1 ft, air.
+    Private Shared Sub BuildInlineModel(ByVal MiddleType As JunctionTypeEnum)
         Dim Api As New AFTAPI.AFTAPIService
         For Tag As Integer = 1 To 3
-            Assert.Equal("", Api.AFTAPIAddJctByCoords(If(Tag = 2, JunctionTypeEnum.ORIFICE, JunctionTypeEnum.PRESSURE_KNOWN), Tag, 200 * Tag, 100))
+            Assert.Equal("", Api.AFTAPIAddJctByCoords(If(Tag = 2, MiddleType, JunctionTypeEnum.PRESSURE_KNOWN), Tag, 200 * Tag, 100))
             If Tag > 1 Then Assert.Equal("", Api.AFTAPIAddPipe(Tag - 1, Tag - 1, Tag))
         Next
         AutoConnectAll(False)
@@ -605,6 +596,21 @@ Public Class GraphOutputTests
         ReDim SystemData.ProjectFluid(1)
         SystemData.ProjectFluid(1) = New CFluid With {.FluidName = "air"}
         SystemData.NumberOfProjectFluids = 1
+    End Sub
+
+    ' J1 (20 psia, 68 deg. F) - pipe 1 - orifice J2 (its window: K 5, flow area 0.0039270 ft2, half
+    ' the pipe's) - pipe 2 - J3 (14.7 psia, 100 deg. F); pipes of 50 ft and 0.1 ft (A 0.0078540 ft2),
+    ' air. Hand (isothermal pipes, Colebrook, mu 1.2185E-5 lbm/ft-s, R 53.353, k 1.4, the orifice's
+    ' dP = K (mdot/A)^2 / (2 rho1 gc), bisection on its inlet pressure): 0.10843 lbm/s, the orifice
+    ' at 18.108 psia, pipe 1 f 0.01753. Isentropic static states, mdot = A P0 (k gc/(R T0))^0.5 M
+    ' (1 + 0.2 M^2)^-3: pipe 1's inlet M 0.12090, 66.462 deg. F, 19.797 psia, v = R T/P = 9.8469
+    ' ft3/lbm, its outlet 525.788 R, so dT static 0.3443 deg. F; flow energy mdot cp T0 = 0.10843 x
+    ' 0.23997 x 527.67 = 13.730 Btu/s; the orifice's flow area M 0.27712, V 309.69 ft/s; its
+    ' equivalent length K D / f = 5 x 0.1 / 0.01753 = 28.52 ft. Adiabatic pipes: the gas reaches J3
+    ' at 68 deg. F.
+    <Fact>
+    Public Sub JunctionTextAndComputedColumnsOfThePipeAndJunctionTables()
+        BuildInlineModel(JunctionTypeEnum.ORIFICE)
         Dialogs.Answer(Of OrificeForm)(Sub(f)
                                            f.OPT_OrificeType_User.Checked = True
                                            f.OPT_Loss_KConstant.Checked = True
@@ -674,6 +680,33 @@ Public Class GraphOutputTests
         Assert.Equal("Stag. Pressure (psid): J1 Inlet - J7 Inlet", Listed)
         Dim Line As String = FORMOutput.LST_GeneralOutput.Items.Cast(Of Object).Select(Function(i) i.ToString()).Single(Function(l) l.StartsWith("P Stag. In J1 - P Stag. In J7= "))
         Assert.Equal(5.3, CDbl(Line.Split("="c)(1).Trim().Split(" "c)(0)), 3)
+    End Sub
+
+    ' BuildInlineModel with J2 a pressure reducing valve set to 10 psia (what its window's OK
+    ' leaves); the Output Control's Transfer Results to Initial When Done and Transfer Valve State
+    ' ticked, then a run. By hand the valve's outlet, at 14.7 psia, is above its set point, so the
+    ' valve closes and nothing flows: J1 and J2 stand at the supply's 20 psia. The run leaves each
+    ' pipe's initial flow 0 lbm/sec, J2's initial pressure 20 psia and J3's 14.7, and the valve
+    ' closed.
+    <Fact>
+    Public Sub RunTransfersResultsAndValveStateToInitialWhenTicked()
+        BuildInlineModel(JunctionTypeEnum.CONTROL_VALVE)
+        With JctObj(JctIndexFromTag(2))
+            .JControlValve.ValveType = 0 : .JControlValve.ControlType = 1 : .JControlValve.ControlValue = 10 : .JControlValve.ControlUnits = "psia" : .JControlValve.LossType = -1
+            .IsJctDefined(False, False)
+        End With
+        Dialogs.Answer(Of OutputPreferenceForm)(Sub(frm)
+                                                    frm.CHK_TransferToInitial.Checked = True
+                                                    frm.CHK_XferVlvState.Checked = True
+                                                    frm.BTN_OK.PerformClick()
+                                                End Sub)
+        FORMMDI.MNU_AnalysisOutput()
+        FORMMDI.MNU_AnalysisRun()
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.Equal(jctstatusEnum.jctstatusClosed, JctObj(JctIndexFromTag(2)).GetJctState())
+        Assert.Equal(20.0, JctObj(JctIndexFromTag(2)).InitialPressure, 3)
+        Assert.Equal(14.7, JctObj(JctIndexFromTag(3)).InitialPressure, 3)
+        Assert.Equal(0.0, PipeObj(PipeIndexFromTag(1)).InitialFlow, 6)
     End Sub
 
 End Class
