@@ -518,12 +518,14 @@ Public Class GraphOutputTests
     End Sub
 
     ' A time simulation of the two-pressure model (pipe 0.01 ft across, J1 falling from 20 psia at
-    ' 0 s to 16 psia at 1 s, steps of 0.5 s), then Velocity Inlet added to the Pipe Transient list.
+    ' 0 s to 16 psia at 1 s, steps of 0.5 s), then OK in the Output Control: the transient tables
+    ' show their default columns (those of the pipe and junction tables), Vel. In among them.
     ' Hand (steady laminar isothermal flow at each step, TransientTests): mdot = gc pi D^4 (P1^2 -
     ' P2^2) / (256 mu R T L) = 4.3893E-5, 2.5755E-5 and 9.5252E-6 lbm/s; V = mdot R T / (P1 A), A =
-    ' 7.854E-5 ft2: 5.4631, 3.5616 and 1.4819 ft/s at 0, 0.5 and 1 s.
+    ' 7.854E-5 ft2: 5.4631, 3.5616 and 1.4819 ft/s at 0, 0.5 and 1 s; into J2 at 14.7 psia 7.4327
+    ' ft/s at 0 s, so its T Static In = 68 - V^2 / (2 cp gc J) = 68 - 55.245 / 12016 = 67.9954 F.
     <Fact>
-    Public Sub TimeSimulationShowsThePipeTransientAndMaxMinTables()
+    Public Sub TimeSimulationShowsTheTransientTablesWithTheirDefaultColumns()
         BuildTwoPressureModel(20, 68, 1000, 0.01)
         With JctObj(JctIndexFromTag(1)).JPresKnown
             .ClearAllTransientData(0)
@@ -541,10 +543,7 @@ Public Class GraphOutputTests
                                                    End Sub)
             FORMMDI.MNU_AnalysisTime()
             FORMMDI.MNU_AnalysisRun()
-            Dialogs.Answer(Of OutputPreferenceForm)(Sub(frm)
-                                                        AddOutputParams(frm, "ot31", "Velocity Inlet")
-                                                        frm.BTN_OK.PerformClick()
-                                                    End Sub)
+            Dialogs.Answer(Of OutputPreferenceForm)(Sub(frm) frm.BTN_OK.PerformClick())
             FORMMDI.MNU_AnalysisOutput()
         Finally
             XTSEnabled = False
@@ -554,36 +553,33 @@ Public Class GraphOutputTests
         Assert.Equal("Time: 1 seconds", FORMOutput.LBL_TimeStep.Text)
         Dim Hand() As Double = {5.4631, 3.5616, 1.4819}
         With FORMOutput.GRD_TransientPipeOutput
-            Assert.Equal("Vel. In" & vbCrLf & "(feet/sec)", .TextMatrix(0, 1))
+            Dim Col As Integer = ColumnOf(FORMOutput.GRD_TransientPipeOutput, "Vel. In")
+            Assert.Equal("Vel. In" & vbCrLf & "(feet/sec)", .TextMatrix(0, Col))
             Assert.Equal(4, .Rows)
             For r As Integer = 1 To 3
-                Assert.InRange(CDbl(.TextMatrix(r, 1)), Hand(r - 1) * 0.99, Hand(r - 1) * 1.01)
+                Assert.InRange(CDbl(.TextMatrix(r, Col)), Hand(r - 1) * 0.99, Hand(r - 1) * 1.01)
             Next
         End With
         With FORMOutput.GRD_TransientPipeMaxMin
-            Assert.InRange(CDbl(.TextMatrix(1, 1)), Hand(0) * 0.99, Hand(0) * 1.01)
-            Assert.Equal("0 seconds", .TextMatrix(1, 2))
-            Assert.InRange(CDbl(.TextMatrix(1, 4)), Hand(2) * 0.99, Hand(2) * 1.01)
-            Assert.Equal("1 seconds", .TextMatrix(1, 5))
+            Dim Col As Integer = ColumnOf(FORMOutput.GRD_TransientPipeMaxMin, "Max Vel. In")
+            Assert.InRange(CDbl(.TextMatrix(1, Col)), Hand(0) * 0.99, Hand(0) * 1.01)
+            Assert.Equal("0 seconds", .TextMatrix(1, Col + 1))
+            Assert.InRange(CDbl(.TextMatrix(1, Col + 3)), Hand(2) * 0.99, Hand(2) * 1.01)
+            Assert.Equal("1 seconds", .TextMatrix(1, Col + 4))
         End With
-        Assert.Equal(7, FORMOutput.GRD_JunctionTransient.Rows)
+        With FORMOutput.GRD_JunctionTransient
+            Assert.Equal(7, .Rows)
+            Assert.Equal("2 (0 seconds)", .TextMatrix(4, 0))
+            Assert.InRange(CDbl(.TextMatrix(4, ColumnOf(FORMOutput.GRD_JunctionTransient, "T Static In"))), 67.9954 - 0.0003, 67.9954 + 0.0003)
+        End With
     End Sub
 
-    ' J1 (20 psia, 68 deg. F) - pipe 1 - orifice J2 (its window: K 5, flow area 0.0039270 ft2, half
-    ' the pipe's) - pipe 2 - J3 (14.7 psia, 100 deg. F); pipes of 50 ft and 0.1 ft (A 0.0078540 ft2),
-    ' air. Hand (isothermal pipes, Colebrook, mu 1.2185E-5 lbm/ft-s, R 53.353, k 1.4, the orifice's
-    ' dP = K (mdot/A)^2 / (2 rho1 gc), bisection on its inlet pressure): 0.10843 lbm/s, the orifice
-    ' at 18.108 psia, pipe 1 f 0.01753. Isentropic static states, mdot = A P0 (k gc/(R T0))^0.5 M
-    ' (1 + 0.2 M^2)^-3: pipe 1's inlet M 0.12090, 66.462 deg. F, 19.797 psia, v = R T/P = 9.8469
-    ' ft3/lbm, its outlet 525.788 R, so dT static 0.3443 deg. F; flow energy mdot cp T0 = 0.10843 x
-    ' 0.23997 x 527.67 = 13.730 Btu/s; the orifice's flow area M 0.27712, V 309.69 ft/s; its
-    ' equivalent length K D / f = 5 x 0.1 / 0.01753 = 28.52 ft. Adiabatic pipes: the gas reaches J3
-    ' at 68 deg. F.
-    <Fact>
-    Public Sub JunctionTextAndComputedColumnsOfThePipeAndJunctionTables()
+    ' J1 (20 psia, 68 deg. F) - pipe 1 - J2 of type MiddleType - pipe 2 - J3 (14.7 psia, 100 deg.
+    ' F); pipes of 50 ft and 0.1 ft, air.
+    Private Shared Sub BuildInlineModel(ByVal MiddleType As JunctionTypeEnum)
         Dim Api As New AFTAPI.AFTAPIService
         For Tag As Integer = 1 To 3
-            Assert.Equal("", Api.AFTAPIAddJctByCoords(If(Tag = 2, JunctionTypeEnum.ORIFICE, JunctionTypeEnum.PRESSURE_KNOWN), Tag, 200 * Tag, 100))
+            Assert.Equal("", Api.AFTAPIAddJctByCoords(If(Tag = 2, MiddleType, JunctionTypeEnum.PRESSURE_KNOWN), Tag, 200 * Tag, 100))
             If Tag > 1 Then Assert.Equal("", Api.AFTAPIAddPipe(Tag - 1, Tag - 1, Tag))
         Next
         AutoConnectAll(False)
@@ -600,6 +596,21 @@ Public Class GraphOutputTests
         ReDim SystemData.ProjectFluid(1)
         SystemData.ProjectFluid(1) = New CFluid With {.FluidName = "air"}
         SystemData.NumberOfProjectFluids = 1
+    End Sub
+
+    ' J1 (20 psia, 68 deg. F) - pipe 1 - orifice J2 (its window: K 5, flow area 0.0039270 ft2, half
+    ' the pipe's) - pipe 2 - J3 (14.7 psia, 100 deg. F); pipes of 50 ft and 0.1 ft (A 0.0078540 ft2),
+    ' air. Hand (isothermal pipes, Colebrook, mu 1.2185E-5 lbm/ft-s, R 53.353, k 1.4, the orifice's
+    ' dP = K (mdot/A)^2 / (2 rho1 gc), bisection on its inlet pressure): 0.10843 lbm/s, the orifice
+    ' at 18.108 psia, pipe 1 f 0.01753. Isentropic static states, mdot = A P0 (k gc/(R T0))^0.5 M
+    ' (1 + 0.2 M^2)^-3: pipe 1's inlet M 0.12090, 66.462 deg. F, 19.797 psia, v = R T/P = 9.8469
+    ' ft3/lbm, its outlet 525.788 R, so dT static 0.3443 deg. F; flow energy mdot cp T0 = 0.10843 x
+    ' 0.23997 x 527.67 = 13.730 Btu/s; the orifice's flow area M 0.27712, V 309.69 ft/s; its
+    ' equivalent length K D / f = 5 x 0.1 / 0.01753 = 28.52 ft. Adiabatic pipes: the gas reaches J3
+    ' at 68 deg. F.
+    <Fact>
+    Public Sub JunctionTextAndComputedColumnsOfThePipeAndJunctionTables()
+        BuildInlineModel(JunctionTypeEnum.ORIFICE)
         Dialogs.Answer(Of OrificeForm)(Sub(f)
                                            f.OPT_OrificeType_User.Checked = True
                                            f.OPT_Loss_KConstant.Checked = True
@@ -631,6 +642,71 @@ Public Class GraphOutputTests
         Assert.InRange(CDbl(Cell(Jcts, 2, "Mach Number Restriction")), 0.27712 - 0.002, 0.27712 + 0.002)
         Assert.InRange(CDbl(Cell(Jcts, 2, "Equivalent Length")), 28.52 * 0.995, 28.52 * 1.005)
         Assert.InRange(CDbl(Cell(Jcts, 3, "T Stag. Inlet")), 68 - 0.05, 68 + 0.05)
+    End Sub
+
+    ' The two-pressure model (J1 20 psia, J2 14.7 psia) with J2 renumbered 7 in its window, run;
+    ' the Output Control's Junction Deltas: Stag. Pressure (psid) at J1's inlet less J7's inlet.
+    ' Opened again, the Output Control keeps the delta and lists it under the junctions' numbers,
+    ' and the general list gives it as 20 - 14.7 = 5.3 psid by hand.
+    <Fact>
+    Public Sub JunctionDeltaOfARenumberedJunction()
+        BuildTwoPressureModel(20)
+        Dialogs.Answer(Of PressureJctForm)(Sub(f)
+                                               f.TXT_JctNumber.Text = "7"
+                                               f.BTN_OK.PerformClick()
+                                           End Sub)
+        FORMWorkspace.WorkspaceJctIndex = JctIndexFromTag(2)
+        OpenSpecWindow()
+        FORMMDI.MNU_AnalysisRun()
+        Dim Listed As String = Nothing
+        Dialogs.Answer(Of OutputPreferenceForm)(Sub(frm)
+                                                    frm.TAB_Output.SelectedTab = frm.TAB_JctDeltas
+                                                    frm.CMB_Parameters.SelectedIndex = frm.CMB_Parameters.AFTListGetIndex(JctOutputParameters.OUT_JCT_PO_IN)
+                                                    Change_ComboBox_ListIndex(frm.CMB_Units, "psid", False, False, False)
+                                                    frm.LST_JctList_Upstream.SelectedIndex = frm.LST_JctList_Upstream.AFTListGetIndex(JctIndexFromTag(1))
+                                                    frm.LST_JctList_Downstream.SelectedIndex = frm.LST_JctList_Downstream.AFTListGetIndex(JctIndexFromTag(7))
+                                                    frm.OPT_Inlet_Upstream.Checked = True
+                                                    frm.OPT_Inlet_Downstream.Checked = True
+                                                    frm.BTN_AddDelta.PerformClick()
+                                                    frm.BTN_OK.PerformClick()
+                                                End Sub)
+        FORMMDI.MNU_AnalysisOutput()
+        Dialogs.Answer(Of OutputPreferenceForm)(Sub(frm)
+                                                    Listed = String.Join(";", frm.LST_Deltas.Items.Cast(Of Object).Select(Function(i) frm.LST_Deltas.GetItemText(i)))
+                                                    frm.BTN_OK.PerformClick()
+                                                End Sub)
+        FORMMDI.MNU_AnalysisOutput()
+        Assert.Empty(Dialogs.Messages)
+        Assert.Equal("Stag. Pressure (psid): J1 Inlet - J7 Inlet", Listed)
+        Dim Line As String = FORMOutput.LST_GeneralOutput.Items.Cast(Of Object).Select(Function(i) i.ToString()).Single(Function(l) l.StartsWith("P Stag. In J1 - P Stag. In J7= "))
+        Assert.Equal(5.3, CDbl(Line.Split("="c)(1).Trim().Split(" "c)(0)), 3)
+    End Sub
+
+    ' BuildInlineModel with J2 a pressure reducing valve set to 10 psia (what its window's OK
+    ' leaves); the Output Control's Transfer Results to Initial When Done and Transfer Valve State
+    ' ticked, then a run. By hand the valve's outlet, at 14.7 psia, is above its set point, so the
+    ' valve closes and nothing flows: J1 and J2 stand at the supply's 20 psia. The run leaves each
+    ' pipe's initial flow 0 lbm/sec, J2's initial pressure 20 psia and J3's 14.7, and the valve
+    ' closed.
+    <Fact>
+    Public Sub RunTransfersResultsAndValveStateToInitialWhenTicked()
+        BuildInlineModel(JunctionTypeEnum.CONTROL_VALVE)
+        With JctObj(JctIndexFromTag(2))
+            .JControlValve.ValveType = 0 : .JControlValve.ControlType = 1 : .JControlValve.ControlValue = 10 : .JControlValve.ControlUnits = "psia" : .JControlValve.LossType = -1
+            .IsJctDefined(False, False)
+        End With
+        Dialogs.Answer(Of OutputPreferenceForm)(Sub(frm)
+                                                    frm.CHK_TransferToInitial.Checked = True
+                                                    frm.CHK_XferVlvState.Checked = True
+                                                    frm.BTN_OK.PerformClick()
+                                                End Sub)
+        FORMMDI.MNU_AnalysisOutput()
+        FORMMDI.MNU_AnalysisRun()
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.Equal(jctstatusEnum.jctstatusClosed, JctObj(JctIndexFromTag(2)).GetJctState())
+        Assert.Equal(20.0, JctObj(JctIndexFromTag(2)).InitialPressure, 3)
+        Assert.Equal(14.7, JctObj(JctIndexFromTag(3)).InitialPressure, 3)
+        Assert.Equal(0.0, PipeObj(PipeIndexFromTag(1)).InitialFlow, 6)
     End Sub
 
 End Class
