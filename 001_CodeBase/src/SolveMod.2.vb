@@ -133,7 +133,7 @@ Partial Module SolveMod
                 Case PipeOutputParameters.OUT_PIPE_ENTHO_IN : Kind = ValueKindEnum.kEnthalpy : Return Cp * .TStag1
                 Case PipeOutputParameters.OUT_PIPE_ENTHO_OUT : Kind = ValueKindEnum.kEnthalpy : Return Cp * .TStag2
                 Case PipeOutputParameters.OUT_PIPE_ENTHO_AVG : Kind = ValueKindEnum.kEnthalpy : Return Cp * (.TStag1 + .TStag2) / 2
-                Case PipeOutputParameters.OUT_PIPE_DENTHO : Kind = ValueKindEnum.kEnthalpy : Return Cp * (.TStag2 - .TStag1)
+                Case PipeOutputParameters.OUT_PIPE_DENTHO : Kind = ValueKindEnum.kEnthalpy : Return Cp * (.TStag1 - .TStag2)
                 Case PipeOutputParameters.OUT_PIPE_RHO_IN : Kind = ValueKindEnum.kDensity : Return .Rho1
                 Case PipeOutputParameters.OUT_PIPE_RHO_OUT : Kind = ValueKindEnum.kDensity : Return .Rho2
                 Case PipeOutputParameters.OUT_PIPE_RHO_AVG : Kind = ValueKindEnum.kDensity : Return (.Rho1 + .Rho2) / 2
@@ -222,12 +222,12 @@ Partial Module SolveMod
                 Case JctOutputParameters.OUT_JCT_T_OUT : Kind = ValueKindEnum.kTemperature : Return .TStaticOut
                 Case JctOutputParameters.OUT_JCT_TO_IN : Kind = ValueKindEnum.kTemperature : Return .TStagIn
                 Case JctOutputParameters.OUT_JCT_TO_OUT : Kind = ValueKindEnum.kTemperature : Return .TStagOut
-                Case JctOutputParameters.OUT_JCT_DTO : Kind = ValueKindEnum.kTempDiff : Return .TStagOut - .TStagIn
+                Case JctOutputParameters.OUT_JCT_DTO : Kind = ValueKindEnum.kTempDiff : Return .TStagIn - .TStagOut
                 Case JctOutputParameters.OUT_JCT_H_IN : Kind = ValueKindEnum.kEnthalpy : Return Cp * .TStaticIn
                 Case JctOutputParameters.OUT_JCT_H_OUT : Kind = ValueKindEnum.kEnthalpy : Return Cp * .TStaticOut
                 Case JctOutputParameters.OUT_JCT_HO_IN : Kind = ValueKindEnum.kEnthalpy : Return Cp * .TStagIn
                 Case JctOutputParameters.OUT_JCT_HO_OUT : Kind = ValueKindEnum.kEnthalpy : Return Cp * .TStagOut
-                Case JctOutputParameters.OUT_JCT_DHO : Kind = ValueKindEnum.kEnthalpy : Return Cp * (.TStagOut - .TStagIn)
+                Case JctOutputParameters.OUT_JCT_DHO : Kind = ValueKindEnum.kEnthalpy : Return Cp * (.TStagIn - .TStagOut)
                 Case JctOutputParameters.OUT_JCT_MASS_FLOW : Kind = ValueKindEnum.kMassFlow : Return .MdotNet
                 Case JctOutputParameters.OUT_JCT_VOL_FLOW : Kind = ValueKindEnum.kVolFlow : Return SafeDiv(.MdotNet, .RhoIn)
                 Case JctOutputParameters.OUT_JCT_M_THRU : Kind = ValueKindEnum.kMassFlow : Return .MdotThru
