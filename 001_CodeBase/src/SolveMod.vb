@@ -1055,6 +1055,8 @@ Module SolveMod
                     If .JSpray.LossType = 0 And .JSpray.CdASolver > 0 Then K = (A / (.JSpray.CdASolver * If(.JSpray.SprayType = 1, .JSpray.SpargerHolesSolver, 1))) ^ 2
                     IsLaw = (.JSpray.LossType = 1 Or .JSpray.LossType = 3)
             End Select
+            'the junction's design factor
+            If .DesignFactor > 0 Then K = K * .DesignFactor
         End With
         If IsLaw Or K < 0 Then K = 0
         Return K
@@ -1119,11 +1121,14 @@ Module SolveMod
         Return False
     End Function
 
-    ''' <summary>Sum of the fitting and loss factors of a pipe (dimensionless K).</summary>
+    ''' <summary>
+    ''' Sum of the fitting and loss factors of a pipe (dimensionless K), times its design factor
+    ''' for losses.
+    ''' </summary>
     Private Function PipeFittingsK(ByVal p As Integer) As Double
         Try
             If PipeObj(p).AddLossObj IsNot Nothing AndAlso PipeObj(p).AddLossObj.NumAddLosses > 0 Then
-                Return PipeObj(p).AddLossObj.CalcTotalK(False, p)
+                Return PipeObj(p).AddLossObj.CalcTotalK(False, p) * If(PipeObj(p).DesignFactorLosses > 0, PipeObj(p).DesignFactorLosses, 1)
             End If
         Catch ex As Exception
             WriteLog(ex)
@@ -1170,18 +1175,52 @@ Module SolveMod
     End Function
 
     ''' <summary>
-    ''' Darcy friction factor: 64/Re for laminar flow (Re below 2300), Colebrook-White for
-    ''' turbulent flow (Re above 4000), and a straight line between the two in the transition.
+    ''' Darcy friction factor: 64/Re for laminar flow (Re below ReLam, 2300 unless given),
+    ''' Colebrook-White for turbulent flow (Re above ReTurb, 4000 unless given), and a straight
+    ''' line between the two in the transition.
     ''' </summary>
-    Public Function FrictionFactor(ByVal Re As Double, ByVal RelRough As Double) As Double
+    Public Function FrictionFactor(ByVal Re As Double, ByVal RelRough As Double, Optional ByVal ReLam As Double = 2300, Optional ByVal ReTurb As Double = 4000) As Double
         Dim FLam, FTurb, X As Double
         If Re < 0.000001 Then Re = 0.000001
-        If Re <= 2300 Then Return 64 / Re
-        FTurb = Colebrook(Math.Max(Re, 4000), RelRough)
-        If Re >= 4000 Then Return FTurb
-        FLam = 64 / 2300
-        X = (Re - 2300) / (4000 - 2300)
+        If Re <= ReLam Then Return 64 / Re
+        FTurb = Colebrook(Math.Max(Re, ReTurb), RelRough)
+        If Re >= ReTurb Then Return FTurb
+        FLam = 64 / ReLam
+        X = (Re - ReLam) / (ReTurb - ReLam)
         Return FLam + X * (FTurb - FLam)
+    End Function
+
+    ''' <summary>
+    ''' Darcy friction factor of pipe p at the Reynolds number Re by the friction model of its
+    ''' window (RoughnessType): Colebrook on its roughness (none when hydraulically smooth) with
+    ''' the laminar and turbulent Reynolds numbers of the System Properties (FrictionFactor), the
+    ''' factor it gives (explicit), none (frictionless), or the factor 4 / F^2 of the transmission
+    ''' factor F of the Weymouth (11.18 d^(1/6), d in inches) or Panhandle A (7.2111 Re^0.07305)
+    ''' equation at an efficiency of 1. A helical tube's factor takes the coil's correction for
+    ''' the ratio r of the pipe's to the coil's diameter: (Re r^2)^(1/20) in turbulent flow (Ito,
+    ''' Re r^2 above 6), 1 + 0.033 (log10 De)^4 for De = Re r^0.5 in laminar flow (Mishra and
+    ''' Gupta). The factor is times the pipe's design factor.
+    ''' </summary>
+    Private Function PipeFrictionFactor(ByVal p As Integer, ByVal Re As Double) As Double
+        Dim F, D, R As Double
+        With PipeObj(p)
+            D = .IDFeet(diaChangeEnum.diaSolverReduced)
+            Select Case .RoughnessType
+                Case frictionModels.frictionSmooth : F = FrictionFactor(Re, 0, SystemData.ReTransLam, SystemData.ReTransTurb)
+                Case frictionModels.frictionExplicit : F = .Roughness
+                Case frictionModels.Frictionless : F = 0
+                Case frictionModels.frictionWeymouth : F = 4 / (11.18 * (D * 12) ^ (1 / 6)) ^ 2
+                Case frictionModels.frictionPanhandle : F = 4 / (7.2111 * Math.Max(Re, 1) ^ 0.07305) ^ 2
+                Case Else : F = FrictionFactor(Re, .eps(diaChangeEnum.diaSolver) / D, SystemData.ReTransLam, SystemData.ReTransTurb)
+            End Select
+            R = .Coil_D_Ratio
+            If .Geometry = PipeGeomEnum.pipeGeomHelical And R > 0 Then
+                If Re <= SystemData.ReTransLam And Re * Math.Sqrt(R) > 1 Then F = F * (1 + 0.033 * Math.Log10(Re * Math.Sqrt(R)) ^ 4)
+                If Re > SystemData.ReTransLam And Re * R * R > 6 Then F = F * (Re * R * R) ^ 0.05
+            End If
+            If .DesignFactor(diaChangeEnum.diaSolver) > 0 Then F = F * .DesignFactor(diaChangeEnum.diaSolver)
+        End With
+        Return F
     End Function
 
     ''' <summary>Colebrook-White: 1/sqrt(f) = -2 log10(e/D/3.7 + 2.51/(Re sqrt(f))), iterated.</summary>
@@ -1275,7 +1314,7 @@ Module SolveMod
             MdotOld = Mdot
             Mdot = A * Math.Sqrt(Math.Abs(S) * GC * FluidDensity(PmF / 144, Tup) / (PmF * Den))
             Re = Mdot * D / (A * Mu)
-            Ff = FrictionFactor(Re, Eps / D)
+            Ff = PipeFrictionFactor(ElemObj(e), Re)
             If Iter > 1 AndAlso Math.Abs(Mdot - MdotOld) <= 0.0000000001 + 0.00000001 * Mdot Then Exit For
         Next Iter
 
@@ -1284,15 +1323,17 @@ Module SolveMod
 
     ''' <summary>
     ''' Mass flow (lbm/sec, positive from ElemFrom to ElemTo) through the junction loss of element
-    ''' e whose pressure drop is a law of the flow (JunctionLossDP, rising with the flow): the flow
-    ''' at which it equals the pressure difference, by bisection, at the upstream density.
+    ''' e whose pressure drop is a law of the flow (JunctionLossDP, rising with the flow, times the
+    ''' junction's design factor): the flow at which it equals the pressure difference, by
+    ''' bisection, at the upstream density.
     ''' </summary>
     Private Function LawFlow(ByVal e As Integer, ByVal Pa As Double, ByVal Pb As Double) As Double
         Dim Up As Integer = If(Pa >= Pb, ElemFrom(e), ElemTo(e))
         Dim Rho As Double = FluidDensity(Math.Max(Math.Max(Pa, Pb), 0.0001), NodeT(Up))
+        Dim DF As Double = If(JctObj(ElemObj(e)).DesignFactor > 0, JctObj(ElemObj(e)).DesignFactor, 1)
 
         If Pa = Pb Then Return 0
-        Return Math.Sign(Pa - Pb) * FlowAtDrop(Function(M) JunctionLossDP(ElemObj(e), ElemArea(e), M, Rho, NodeT(Up)), Math.Abs(Pa - Pb))
+        Return Math.Sign(Pa - Pb) * FlowAtDrop(Function(M) DF * JunctionLossDP(ElemObj(e), ElemArea(e), M, Rho, NodeT(Up)), Math.Abs(Pa - Pb))
     End Function
 
     ''' <summary>

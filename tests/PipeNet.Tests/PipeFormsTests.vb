@@ -12,7 +12,7 @@ Public Class PipeFormsTests
 
     ' Shows the tab page of the window's tab control that holds Ctrl, so that its button can be
     ' pressed.
-    Private Shared Sub ShowTabOf(ByVal Ctrl As Control, ByVal Tabs As Control)
+    Friend Shared Sub ShowTabOf(ByVal Ctrl As Control, ByVal Tabs As Control)
         Do While Ctrl.Parent IsNot Tabs
             Ctrl = Ctrl.Parent
         Loop

@@ -20,7 +20,7 @@ Public Class SolverTests
     ' Assigned pressure 20 psia (J1), pipe 1, the junction J2 of type JType and, with Outlets 1 or
     ' 2, pipe 2 (and 3) to assigned pressures of 14.7 psia (J3, J4); 50 ft of 0.1 ft pipe each, air
     ' at 68 deg. F. Returns the index of J2.
-    Private Shared Function BuildJunctionModel(ByVal JType As JunctionTypeEnum, ByVal Outlets As Integer) As Integer
+    Friend Shared Function BuildJunctionModel(ByVal JType As JunctionTypeEnum, ByVal Outlets As Integer) As Integer
         Dim Api As New AFTAPI.AFTAPIService
         Assert.Equal("", Api.AFTAPIAddJctByCoords(JunctionTypeEnum.PRESSURE_KNOWN, 1, 100, 100))
         Assert.Equal("", Api.AFTAPIAddJctByCoords(JType, 2, 300, 100))
@@ -58,7 +58,7 @@ Public Class SolverTests
     End Function
 
     ' Opens the property window of junction j from the workspace; Act fills it and presses OK.
-    Private Shared Sub SetInWindow(Of T As Form)(ByVal j As Integer, ByVal Act As Action(Of T))
+    Friend Shared Sub SetInWindow(Of T As Form)(ByVal j As Integer, ByVal Act As Action(Of T))
         Dialogs.Answer(Of T)(Act)
         FORMWorkspace.WorkspaceJctIndex = j
         OpenSpecWindow()
