@@ -80,7 +80,11 @@ Friend Class CJctAreaChange
     ''' </summary>
     Private LoadFlag As Boolean
 
+    ''' <summary>
+    ''' The solver takes the window's loss factor (referenced to the basis area).
+    ''' </summary>
     Public Overloads Sub SetupInitialSolverData(ByRef SolverType As analysisTypeEnum)
+        mvarSolverLossValue = LossValueUser
     End Sub
 
     Public Overloads Sub SetupTransientData(Optional ByRef ClearMessagesFlag As Boolean = True)

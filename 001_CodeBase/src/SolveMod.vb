@@ -821,7 +821,7 @@ Module SolveMod
                     ElemTo(NumElems) = JctNodeOut(j)
                     ElemK(NumElems) = K
                     ElemLaw(NumElems) = IsLaw
-                    ElemArea(NumElems) = Math.Min(PipeObj(InPipe).Area(diaChangeEnum.diaSolver), PipeObj(OutPipe).Area(diaChangeEnum.diaSolver))
+                    ElemArea(NumElems) = Math.Min(PipeObj(InPipe).Area(diaChangeEnum.diaSolverReduced), PipeObj(OutPipe).Area(diaChangeEnum.diaSolverReduced))
                 End If
             End If
         Next j
@@ -853,7 +853,7 @@ Module SolveMod
                     ElemObj(NumElems) = j
                     ElemFrom(NumElems) = NumNodes
                     ElemTo(NumElems) = JctNodeIn(j)
-                    ElemArea(NumElems) = PipeObj(JctObj(j).PipeIndex(Leg)).Area(diaChangeEnum.diaSolver)
+                    ElemArea(NumElems) = PipeObj(JctObj(j).PipeIndex(Leg)).Area(diaChangeEnum.diaSolverReduced)
                 Next Leg
             End If
         Next j
@@ -876,7 +876,8 @@ Module SolveMod
                 PipeElem(p) = e
                 ElemFrom(e) = PipeEndNode(p, .UpstreamJctIndex)
                 ElemTo(e) = PipeEndNode(p, .DownstreamJctIndex)
-                ElemArea(e) = .Area(diaChangeEnum.diaSolver)
+                'the area less its ID reduction (scaling)
+                ElemArea(e) = .Area(diaChangeEnum.diaSolverReduced)
                 ElemK(e) = PipeFittingsK(p)
             End With
         Next p
@@ -964,11 +965,12 @@ Module SolveMod
     ''' (K = 891 d^4 / Cv^2 with d in inches); screens, venturis, bends, general components,
     ''' orifices and relief valves their K referenced to their base area (JctBaseArea), or the K
     ''' of their discharge coefficient (K_Orifice_From_Cd); a spray and an exit orifice given by
-    ''' its Cd the K of its CdA, (A/CdA)^2; area changes
-    ''' and heat exchangers with a loss coefficient their solver loss value, a control valve its
-    ''' fully open K (FullyOpenK). The loss models the windows number 3 (resistance curve), the
-    ''' 3-K and equivalent length bends and the fire sprinkler K give no K but IsLaw True: their
-    ''' pressure drop is JunctionLossDP. Other junction types join their pipes without a loss.
+    ''' its Cd the K of its CdA, (A/CdA)^2; area changes their solver loss value referenced to
+    ''' their basis area, heat exchangers with a loss coefficient their solver loss value, a
+    ''' control valve its fully open K (FullyOpenK). The loss models the windows number 3
+    ''' (resistance curve), the 3-K and equivalent length bends and the fire sprinkler K give no K
+    ''' but IsLaw True: their pressure drop is JunctionLossDP. Other junction types join their
+    ''' pipes without a loss. The K is times the junction's design factor.
     ''' </summary>
     Private Function JunctionLossK(ByVal j As Integer, Optional ByRef IsLaw As Boolean = False) As Double
         Dim K As Double = 0
@@ -1007,7 +1009,7 @@ Module SolveMod
                 Case JunctionTypeEnum.CONTROL_VALVE
                     K = .JControlValve.FullyOpenK(j, 0)
                 Case JunctionTypeEnum.AREA_CHANGE
-                    K = .JAreaChange.LossValue(diaChangeEnum.diaSolver)
+                    K = .JAreaChange.LossValue(diaChangeEnum.diaSolver) * (A / JctBaseArea(j, .JAreaChange.BaseAreaType, .JAreaChange.BaseAreaValue, .JAreaChange.BaseAreaUnits)) ^ 2
                 Case JunctionTypeEnum.HEAT_EXCH
                     If .JHeatExch.LossType = 1 Then K = .JHeatExch.LossValue(diaChangeEnum.diaSolver)
                     IsLaw = (.JHeatExch.LossType = 3)
@@ -1066,7 +1068,7 @@ Module SolveMod
     Private Function JctLossArea(ByVal j As Integer) As Double
         Dim A As Double = 0
         For k As Integer = 1 To Math.Min(JctObj(j).NumberOfPipes, 2)
-            Dim Ak As Double = PipeObj(JctObj(j).PipeIndex(k)).Area(diaChangeEnum.diaSolver)
+            Dim Ak As Double = PipeObj(JctObj(j).PipeIndex(k)).Area(diaChangeEnum.diaSolverReduced)
             If A = 0 Or Ak < A Then A = Ak
         Next k
         Return A
@@ -1074,7 +1076,8 @@ Module SolveMod
 
     ''' <summary>
     ''' Area (ft2) a junction's loss value is referenced to, by its base area type: the upstream
-    ''' (0, 4) or downstream (1, 5) pipe, a user area (2) or diameter (3) in Units.
+    ''' (0, 4) or downstream (1, 5) pipe (4 and 5 less its ID reduction), a user area (2) or
+    ''' diameter (3) in Units.
     ''' </summary>
     Private Function JctBaseArea(ByVal j As Integer, ByVal BaseType As Integer, ByVal BaseValue As Single, ByVal Units As String) As Double
         Dim k As Integer = 1
@@ -1084,7 +1087,7 @@ Module SolveMod
             Case BaseAreaTypeEnum.baseareaDownstream, BaseAreaTypeEnum.baseareaDownstreamReduced
                 If JctObj(j).NumberOfPipes >= 2 Then k = 2
         End Select
-        Return PipeObj(JctObj(j).PipeIndex(k)).Area(diaChangeEnum.diaSolver)
+        Return PipeObj(JctObj(j).PipeIndex(k)).Area(If(BaseType >= BaseAreaTypeEnum.baseareaUpstreamReduced, diaChangeEnum.diaSolverReduced, diaChangeEnum.diaSolver))
     End Function
 
     ''' <summary>Area (ft2) of Value in Units, given as an area (AreaType 0) or a diameter (1).</summary>
@@ -1281,7 +1284,7 @@ Module SolveMod
         End If
 
         With PipeObj(ElemObj(e))
-            D = .IDFeet(diaChangeEnum.diaSolver)
+            D = .IDFeet(diaChangeEnum.diaSolverReduced)
             L = .LengthTotalFeet
             Eps = .eps(diaChangeEnum.diaSolver)
             Dz = .PipeElevationFeet(2) - .PipeElevationFeet(1)
@@ -1565,7 +1568,7 @@ Module SolveMod
                 If .Stagnation <> 0 And .ValveType <> 3 Then
                     For k = 1 To 2
                         p = JctObj(j).PipeIndex(k)
-                        If PipeEndNode(p, j) = n And PipeElem(p) > 0 Then Call StaticState(ElemMdot(PipeElem(p)), PipeObj(p).Area(diaChangeEnum.diaSolver), NodeP(n), NodeT(n), PStatic, TStatic, Rho, V, Mach, Sonic)
+                        If PipeEndNode(p, j) = n And PipeElem(p) > 0 Then Call StaticState(ElemMdot(PipeElem(p)), PipeObj(p).Area(diaChangeEnum.diaSolverReduced), NodeP(n), NodeT(n), PStatic, TStatic, Rho, V, Mach, Sonic)
                     Next k
                     If PStatic > 0 Then PSet = PSet * NodeP(n) / PStatic
                 End If
@@ -1665,7 +1668,7 @@ Module SolveMod
         For k = 1 To JctObj(j).NumberOfPipes
             p = JctObj(j).PipeIndex(k)
             If PipeEndNode(p, j) = n And PipeElem(p) > 0 Then
-                Call StaticState(ElemMdot(PipeElem(p)), PipeObj(p).Area(diaChangeEnum.diaSolver), NodeP(n), NodeT(n), PStatic, TStatic, Rho, V, Mach, Sonic)
+                Call StaticState(ElemMdot(PipeElem(p)), PipeObj(p).Area(diaChangeEnum.diaSolverReduced), NodeP(n), NodeT(n), PStatic, TStatic, Rho, V, Mach, Sonic)
                 Return NodeP(n) - PStatic
             End If
         Next k
@@ -1999,7 +2002,7 @@ Module SolveMod
                         Dim p As Integer = JctObj(j).PipeIndex(k)
                         Dim e As Integer = If(p > 0, PipeElem(p), 0)
                         If e > 0 AndAlso ((ElemFrom(e) = n And ElemMdot(e) > 0) Or (ElemTo(e) = n And ElemMdot(e) < 0)) Then
-                            Call StaticState(ElemMdot(e), PipeObj(p).Area(diaChangeEnum.diaSolver), NodeP(n), NodeT(n), PStatic, TStatic, Rho, V, Mach, Sonic)
+                            Call StaticState(ElemMdot(e), PipeObj(p).Area(diaChangeEnum.diaSolverReduced), NodeP(n), NodeT(n), PStatic, TStatic, Rho, V, Mach, Sonic)
                         End If
                     Next k
                     Return .DischargeTemperatureSolver + V * V / (2 * GasCp() * GC * FT_LBF_PER_BTU)

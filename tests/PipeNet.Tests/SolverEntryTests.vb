@@ -97,6 +97,46 @@ Public Class SolverEntryTests
         Assert.InRange(JctResults(j).PStagIn - JctResults(j).PStagOut, 1.0047 - 0.001, 1.0047 + 0.001)
     End Sub
 
+    ' One pipe, 100 ft of 0.1 ft, 20 to 14.7 psia, its ID reduced by 25 % (scaling): solved at
+    ' 0.075 ft (A = 0.0044179 ft2). Hand: Re 80070, f 0.01885, mdot = 0.057472 lbm/s (0.123277 at
+    ' 0.1 ft).
+    <Fact>
+    Public Sub PipeIDReductionNarrowsTheSolvedPipe()
+        BuildTwoPressureModel(20, 68, 100, 0.1)
+        SetPipeInWindow(1, Sub(f)
+                               f.CHK_Scaling.Checked = True
+                               f.TXT_ScalingFactor.Text = "25"
+                               f.BTN_OK.PerformClick()
+                           End Sub)
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(PipeResults(1).Mdot, 0.057472 * 0.999, 0.057472 * 1.001)
+    End Sub
+
+    ' Area change J2 from pipe 1 (0.1 ft) to pipe 2 of 0.07 ft (A = 0.0038485 ft2), a user K 0.6
+    ' on its basis area, the upstream pipe's: on the small pipe K = 0.6 (0.07/0.1)^4 = 0.14406.
+    ' Hand: mdot = 0.063401 lbm/s, J2 19.3082 -> 19.2655 psia (0.6 taken on the small pipe: 0.062455).
+    <Fact>
+    Public Sub AreaChangeKIsTakenOnItsBasisArea()
+        Dim j As Integer = SolverTests.BuildJunctionModel(JunctionTypeEnum.AREA_CHANGE, 1)
+        PipeObj(2).ID = 0.07
+        PipeObj(2).IsPipeDefined(True)
+        SolverTests.SetInWindow(Of AreaChangeForm)(j, Sub(f)
+                                                          f.OPT_Type_User.Checked = True
+                                                          f.CMB_BaseAreaType.SelectedIndex = f.CMB_BaseAreaType.AFTListGetIndex(BaseAreaTypeEnum.baseareaUpstream)
+                                                          f.TXT_Loss.Text = "0.6"
+                                                          f.BTN_OK.PerformClick()
+                                                      End Sub)
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(PipeResults(1).Mdot, 0.063401 * 0.999, 0.063401 * 1.001)
+        Assert.InRange(JctResults(j).K, 0.14406 - 0.0001, 0.14406 + 0.0001)
+    End Sub
+
     ' One pipe, 100 ft of 0.1 ft, 20 to 14.7 psia, a helical tube on a 6 inch coil (d/Dc = 0.2):
     ' Ito's turbulent coil friction f_c = f (Re (d/Dc)^2)^(1/20). Hand: Re 102890, f 0.01788 x
     ' 1.5161 = 0.02711, mdot = 0.098466 lbm/s (straight 0.123277).
