@@ -682,9 +682,10 @@ Module SolveMod
     ''' outlet side. Tanks and assigned-pressure junctions fix their node pressure; assigned-flow
     ''' junctions add an external flow; a junction that discharges to a known pressure
     ''' (ExitBoundary) gets a fixed node at that pressure and its loss or relief valve as an
-    ''' element to it; a tee or wye with the detailed loss model, and a branch with a K for any of
-    ''' its pipes, gets a node at each pipe's end, joined to its own node by a leg element that
-    ''' takes the loss of that leg (UpdateTeeLosses).
+    ''' element to it; a tee or wye with the detailed loss model, a branch with a K for any of
+    ''' its pipes and an assigned flow with a loss factor get a node at each pipe's end, joined to
+    ''' their own node by a leg element that takes the loss of that leg (UpdateTeeLosses). A
+    ''' junction closed by its special condition (IsJctClosed) gets no element.
     ''' </summary>
     Private Function BuildNetwork(ByRef Msg As String) As Boolean
         Dim j, p, n, e As Integer
@@ -772,7 +773,7 @@ Module SolveMod
                 PSum += NodeP(n)
                 If NodeT(n) > 0 Then TSum += NodeT(n)
             End If
-            If JctObj(j).NumberOfPipes > 0 AndAlso JctObj(j).SpecialConditionSolver <= 0 AndAlso ExitBoundary(j, PExit, TExit) Then
+            If JctObj(j).NumberOfPipes > 0 AndAlso Not IsJctClosed(j) AndAlso ExitBoundary(j, PExit, TExit) Then
                 NumNodes += 1
                 JctNodeExit(j) = NumNodes
                 NodeJct(NumNodes) = j
@@ -797,11 +798,13 @@ Module SolveMod
             If NodeFixed(JctNodeIn(j)) Then Continue For
             If JctNodeExit(j) > 0 Then Continue For
             K = JunctionLossK(j, IsLaw)
-            Dim IsPump As Boolean = JctObj(j).JctType = JunctionTypeEnum.PUMP AndAlso JctObj(j).JPump.PumpType <= 5
+            'a pump off with the flow through it, a control valve fully open and a relief valve failed open (special condition 2) are their loss only
+            Dim IsOpen As Boolean = JctObj(j).SpecialConditionSolver = 2
+            Dim IsPump As Boolean = JctObj(j).JctType = JunctionTypeEnum.PUMP AndAlso JctObj(j).JPump.PumpType <= 5 AndAlso Not IsOpen
             'pressure reducing, pressure sustaining, flow control and constant pressure drop valves
-            Dim IsControl As Boolean = JctObj(j).JctType = JunctionTypeEnum.CONTROL_VALVE AndAlso JctObj(j).JControlValve.ValveType <= 3
-            Dim IsRelief As Boolean = JctObj(j).JctType = JunctionTypeEnum.RELIEF_VALVE AndAlso JctObj(j).JReliefValve.ValveType <> 3
-            If K > 0 Or IsLaw Or IsPump Or IsControl Or IsRelief Or JctObj(j).SpecialConditionSolver > 0 Then
+            Dim IsControl As Boolean = JctObj(j).JctType = JunctionTypeEnum.CONTROL_VALVE AndAlso JctObj(j).JControlValve.ValveType <= 3 AndAlso Not IsOpen
+            Dim IsRelief As Boolean = JctObj(j).JctType = JunctionTypeEnum.RELIEF_VALVE AndAlso JctObj(j).JReliefValve.ValveType <> 3 AndAlso Not IsOpen
+            If K > 0 Or IsLaw Or IsPump Or IsControl Or IsRelief Or IsJctClosed(j) Then
                 InPipe = JctObj(j).PipeIndex(1)
                 OutPipe = JctObj(j).PipeIndex(2)
                 If PipeObj(OutPipe).DownstreamJctIndex = j And PipeObj(InPipe).UpstreamJctIndex = j Then
@@ -813,7 +816,7 @@ Module SolveMod
                 NodeJct(NumNodes) = j
                 NodeElev(NumNodes) = JctObj(j).JctElevation(2)
                 'the second node belongs to the outlet pipe
-                If JctObj(j).SpecialConditionSolver <= 0 Then
+                If Not IsJctClosed(j) Then
                     NumElems += 1
                     ElemKind(NumElems) = If(IsPump, 3, If(IsControl, 4, If(IsRelief, 5, 2)))
                     ElemObj(NumElems) = j
@@ -831,7 +834,7 @@ Module SolveMod
             If JctObj(j) Is Nothing Then Continue For
             If JctNodeExit(j) > 0 Then
                 NumElems += 1
-                ElemKind(NumElems) = If(JctObj(j).JctType = JunctionTypeEnum.RELIEF_VALVE, 5, 2)
+                ElemKind(NumElems) = If(JctObj(j).JctType = JunctionTypeEnum.RELIEF_VALVE And JctObj(j).SpecialConditionSolver <> 2, 5, 2)
                 ElemObj(NumElems) = j
                 ElemFrom(NumElems) = JctNodeIn(j)
                 ElemTo(NumElems) = JctNodeExit(j)
@@ -839,9 +842,9 @@ Module SolveMod
                 ElemLaw(NumElems) = IsLaw
                 ElemArea(NumElems) = JctLossArea(j)
             End If
-            'tee or wye legs, and the legs of the pipes of a branch, assigned pressure, tank or spray with a K
-            If (JctObj(j).JctType = JunctionTypeEnum.TEE_AND_WYE AndAlso JctObj(j).NumberOfPipes = 3 AndAlso JctObj(j).JTeeWye.LossType = 1) Or ((JctObj(j).JctType = JunctionTypeEnum.BRANCH Or JctObj(j).JctType = JunctionTypeEnum.PRESSURE_KNOWN Or JctObj(j).JctType = JunctionTypeEnum.TANK Or JctObj(j).JctType = JunctionTypeEnum.SPRAY) AndAlso Enumerable.Range(1, JctObj(j).NumberOfPipes).Any(Function(i) JctObj(j).SpecificJunctionType.K_In(i) > 0 Or JctObj(j).SpecificJunctionType.K_Out(i) > 0)) Then
-                If JctObj(j).SpecialConditionSolver > 0 Then Continue For
+            'tee or wye legs, and the legs of the pipes of a branch, assigned pressure, tank or spray with a K and of an assigned flow with its loss factor
+            If (JctObj(j).JctType = JunctionTypeEnum.TEE_AND_WYE AndAlso JctObj(j).NumberOfPipes = 3 AndAlso JctObj(j).JTeeWye.LossType = 1) Or ((JctObj(j).JctType = JunctionTypeEnum.BRANCH Or JctObj(j).JctType = JunctionTypeEnum.PRESSURE_KNOWN Or JctObj(j).JctType = JunctionTypeEnum.TANK Or JctObj(j).JctType = JunctionTypeEnum.SPRAY) AndAlso Enumerable.Range(1, JctObj(j).NumberOfPipes).Any(Function(i) JctObj(j).SpecificJunctionType.K_In(i) > 0 Or JctObj(j).SpecificJunctionType.K_Out(i) > 0)) Or (JctObj(j).JctType = JunctionTypeEnum.FLOW_KNOWN AndAlso JctObj(j).JFlowKnown.LossValue > 0) Then
+                If IsJctClosed(j) Then Continue For
                 For Leg As Integer = 1 To JctObj(j).NumberOfPipes
                     NumNodes += 1
                     TeeLegNode(j, Leg) = NumNodes
@@ -867,8 +870,8 @@ Module SolveMod
                     Return False
                 End If
                 If .SpecialConditionSolver > 0 Then Continue For
-                If JctObj(.UpstreamJctIndex).SpecialConditionSolver > 0 And JctObj(.UpstreamJctIndex).NumberOfPipes <> 2 Then Continue For
-                If JctObj(.DownstreamJctIndex).SpecialConditionSolver > 0 And JctObj(.DownstreamJctIndex).NumberOfPipes <> 2 Then Continue For
+                If IsJctClosed(.UpstreamJctIndex) And JctObj(.UpstreamJctIndex).NumberOfPipes <> 2 Then Continue For
+                If IsJctClosed(.DownstreamJctIndex) And JctObj(.DownstreamJctIndex).NumberOfPipes <> 2 Then Continue For
                 NumElems += 1
                 e = NumElems
                 ElemKind(e) = 1
@@ -960,6 +963,15 @@ Module SolveMod
     End Function
 
     ''' <summary>
+    ''' True when junction j is closed by its special condition: any but 2, which holds a check
+    ''' valve open, a relief valve failed open, a control valve fully open without control, a heat
+    ''' exchanger without its heat transfer and a pump or compressor off with the flow through it.
+    ''' </summary>
+    Private Function IsJctClosed(ByVal j As Integer) As Boolean
+        Return JctObj(j).SpecialConditionSolver > 0 And JctObj(j).SpecialConditionSolver <> 2
+    End Function
+
+    ''' <summary>
     ''' Loss factor K of a junction's loss element, referenced to the smaller connected pipe area
     ''' (JctLossArea). Valves, check valves and relief valves give K directly or through Cv or Kv
     ''' (K = 891 d^4 / Cv^2 with d in inches); screens, venturis, bends, general components,
@@ -995,6 +1007,7 @@ Module SolveMod
                             K = .JValve.LossValue(diaChangeEnum.diaSolver)
                             If .JValve.BaseAreaSqFt > 0 And A > 0 Then K = K * (A / .JValve.BaseAreaSqFt) ^ 2
                     End Select
+                    IsLaw = (.JValve.LossType = 3)
                 Case JunctionTypeEnum.CHECK_VALVE
                     Select Case .JCheckValve.LossType
                         Case 0 'Cv
@@ -1098,9 +1111,10 @@ Module SolveMod
     End Function
 
     ''' <summary>
-    ''' True when junction j discharges to a known pressure: a spray, an exit orifice (ExitType -1)
-    ''' and an exit or inline exit relief valve (ValveType 2, 3). PExit (psia) and TExit (deg. R, 0
-    ''' when none is given) are that pressure and the temperature of the gas coming back from it.
+    ''' True when junction j discharges to a known pressure: a spray, an exit orifice or exit
+    ''' valve (ExitType -1) and an exit or inline exit relief valve (ValveType 2, 3). PExit (psia)
+    ''' and TExit (deg. R, 0 when none is given) are that pressure and the temperature of the gas
+    ''' coming back from it.
     ''' </summary>
     Private Function ExitBoundary(ByVal j As Integer, ByRef PExit As Double, ByRef TExit As Double) As Boolean
         TExit = 0
@@ -1118,6 +1132,11 @@ Module SolveMod
                 Case JunctionTypeEnum.RELIEF_VALVE
                     If .JReliefValve.ValveType <> 2 And .JReliefValve.ValveType <> 3 Then Return False
                     PExit = .JReliefValve.BackPressureSolver
+                    Return True
+                Case JunctionTypeEnum.VALVE
+                    If .JValve.ExitType <> -1 Or .NumberOfPipes <> 1 Then Return False
+                    PExit = ConvertPressure(.JValve.BackPressure, .JValve.BackPressureUnits, "psia", GetPAmbientAt(PressureAmbientLocationEnum.UseElevation, 0, 0, .JctElevation(1), 0))
+                    If UnitsExist(.JValve.BackTemperatureUnits) Then TExit = ConvertTemperature(.JValve.BackTemperature, .JValve.BackTemperatureUnits, "deg. R")
                     Return True
             End Select
         End With
@@ -1248,8 +1267,8 @@ Module SolveMod
     ''' the friction factor iterated on the Reynolds number. A junction loss uses
     ''' dP = K G^2 / (2 rho_up gc), or its pressure drop law (LawFlow); a pump gives its flow by
     ''' PumpFlow, a control valve by ControlValveFlow and a relief valve by ReliefValveFlow from
-    ''' the flow of its fully open loss (a steep line when it has none); a tee or wye leg is a
-    ''' steep line about its loss (ElemOffset).
+    ''' the flow of its fully open loss (a steep line when it has none); a check valve passes no
+    ''' reverse flow; a tee or wye leg is a steep line about its loss (ElemOffset).
     ''' </summary>
     Private Function ElementFlow(ByVal e As Integer, ByVal Pa As Double, ByVal Pb As Double, ByRef Ff As Double) As Double
         Dim PaF, PbF, PmF, S, Den, Tup, Mdot, MdotOld, Re, Mu, D, L, Eps, A, Dz, RhoUp As Double
@@ -1278,6 +1297,8 @@ Module SolveMod
                 RhoUp = FluidDensity(PbF / 144, Tup)
                 Mdot = -A * Math.Sqrt(2 * RhoUp * GC * (PbF - PaF) / ElemK(e))
             End If
+            'a check valve passes no flow against its direction unless its special condition holds it open
+            If Mdot < 0 AndAlso JctObj(ElemObj(e)).JctType = JunctionTypeEnum.CHECK_VALVE AndAlso JctObj(ElemObj(e)).SpecialConditionSolver <> 2 Then Mdot = 0
             If ElemKind(e) = 4 Then Return ControlValveFlow(e, Pa, Pb, Mdot)
             If ElemKind(e) = 5 Then Return ReliefValveFlow(e, Pa, Pb, Mdot)
             Return Mdot
@@ -1451,7 +1472,7 @@ Module SolveMod
     ''' toward the junction for a leg flowing in and away from it for a leg flowing out. A branch,
     ''' assigned pressure, tank or spray with a K (its grid's K_Out for flow out of a pipe, K_In for
     ''' flow into it) gives each of its pipes' legs the drop K of that pipe's own dynamic pressure
-    ''' at the junction's density.
+    ''' at the junction's density, and an assigned flow its loss factor's drop the same way.
     ''' </summary>
     Private Sub UpdateTeeLosses()
         Dim j, k, c, o, p As Integer
@@ -1466,7 +1487,7 @@ Module SolveMod
                     p = JctObj(j).PipeIndex(k)
                     M(1) = 0
                     If PipeElem(p) > 0 Then M(1) = If(PipeObj(p).DownstreamJctIndex = j, 1, -1) * ElemMdot(PipeElem(p))
-                    ElemOffset(TeeLegElem(j, k)) = Math.Sign(M(1)) * If(M(1) > 0, JctObj(j).SpecificJunctionType.K_Out(k), JctObj(j).SpecificJunctionType.K_In(k)) * M(1) * M(1) / (2 * Rho * ElemArea(TeeLegElem(j, k)) ^ 2 * GC) / 144
+                    ElemOffset(TeeLegElem(j, k)) = Math.Sign(M(1)) * If(JctObj(j).JctType = JunctionTypeEnum.FLOW_KNOWN, JctObj(j).JFlowKnown.LossValue, If(M(1) > 0, JctObj(j).SpecificJunctionType.K_Out(k), JctObj(j).SpecificJunctionType.K_In(k))) * M(1) * M(1) / (2 * Rho * ElemArea(TeeLegElem(j, k)) ^ 2 * GC) / 144
                 Next k
                 Continue For
             End If
@@ -1490,6 +1511,32 @@ Module SolveMod
             Next k
         Next j
     End Sub
+
+    ''' <summary>
+    ''' The stagnation pressure and temperature of each assigned pressure junction whose pressure
+    ''' and temperature are static (Stagnation not 0): those whose static state at the end of its
+    ''' pipe, at that pipe's last flow (StaticState), is its pressure and temperature. Returns the
+    ''' largest relative change of those stagnation pressures.
+    ''' </summary>
+    Private Function UpdateStaticPressures() As Double
+        Dim j, k, p, n As Integer
+        Dim PStatic, TStatic, Rho, V, Mach, Sonic, PNew, Change As Double
+
+        For j = 1 To MaxJctIndex
+            If JctObj(j) Is Nothing OrElse JctObj(j).JctType <> JunctionTypeEnum.PRESSURE_KNOWN OrElse JctObj(j).JPresKnown.Stagnation = 0 Then Continue For
+            n = JctNodeIn(j)
+            For k = 1 To JctObj(j).NumberOfPipes
+                p = JctObj(j).PipeIndex(k)
+                If PipeElem(p) = 0 Then Continue For
+                Call StaticState(ElemMdot(PipeElem(p)), PipeObj(p).Area(diaChangeEnum.diaSolverReduced), NodeP(n), NodeT(n), PStatic, TStatic, Rho, V, Mach, Sonic)
+                PNew = JctObj(j).JPresKnown.PressureSolver * NodeP(n) / PStatic
+                Change = Math.Max(Change, Math.Abs(PNew - NodeP(n)) / PNew)
+                NodeP(n) = PNew
+                NodeT(n) = JctObj(j).JPresKnown.TemperatureSolver * NodeT(n) / TStatic
+            Next k
+        Next j
+        Return Change
+    End Function
 
     ''' <summary>
     ''' Loss factor of leg k of tee or wye j, referenced to the velocity of its common leg c, for
@@ -1714,7 +1761,8 @@ Module SolveMod
     ''' the node (or to 1E-10 lbm/sec over the tolerance, the flow ElementFlow resolves, when that
     ''' is larger), is within the flow tolerance (SolutionData), and every control and relief valve
     ''' is in the state that the converged pressures call for (ElemState; else it goes on in that
-    ''' state).
+    ''' state). An assigned pressure given as static takes the stagnation pressure of its pipe's
+    ''' last flow in each iteration (UpdateStaticPressures), its change counted as a pressure change.
     ''' </summary>
     Private Sub SolveNetwork(ByVal ShowProgress As Boolean)
         Dim NumEqn, i, n, e, Iter, MaxIter As Integer
@@ -1726,6 +1774,7 @@ Module SolveMod
         Dim NodeThru() As Double
         Dim MaxRelDPNode, MaxRelResNode As Integer
         Dim StateChanged As Boolean
+        Dim StaticChange As Double
 
         NumEqn = 0
         For n = 1 To NumNodes
@@ -1749,8 +1798,9 @@ Module SolveMod
         For Iter = 1 To MaxIter
             SolverIterations = Iter
 
-            'element flows at the current pressures, the tee and wye losses from the last flows
+            'element flows at the current pressures, the tee and wye losses and the static assigned pressures from the last flows
             Call UpdateTeeLosses()
+            StaticChange = UpdateStaticPressures()
             For e = 1 To NumElems
                 ElemMdot(e) = ElementFlow(e, NodeP(ElemFrom(e)), NodeP(ElemTo(e)), ElemFf(e))
             Next e
@@ -1856,6 +1906,7 @@ Module SolveMod
                 Next n
             End If
 
+            MaxRelDP = Math.Max(MaxRelDP, StaticChange)
             SolverMaxRelPressureChange = MaxRelDP
             SolverMaxRelFlowImbalance = MaxRelRes
             Call AddHistory("P", Iter, MaxRelDP, MaxRelDPNode)
@@ -1985,9 +2036,11 @@ Module SolveMod
     ''' its pipe), or for the types that exchange heat with a second stream TIn raised by
     ''' eff Cmin (T2 - TIn) / (mdot cp), eff its effectiveness (HexEffectiveness) for
     ''' NTU = U A / Cmin, C = mdot cp of each stream and T2 the second stream's inlet temperature.
+    ''' With no heat transfer (special condition 2) the gas leaves at TIn.
     ''' </summary>
     Private Function HeatExchangerOutletT(ByVal j As Integer, ByVal TIn As Double, ByVal Mdot As Double, ByVal n As Integer) As Double
         Dim CSys, CSec, CMin, PStatic, TStatic, Rho, V, Mach, Sonic As Double
+        If JctObj(j).SpecialConditionSolver = 2 Then Return TIn
         With JctObj(j).JHeatExch
             Select Case .HexType
                 Case HexEnum.HexHeatInConstant : Return TIn + .HeatRateSolver / (Mdot * GasCp())

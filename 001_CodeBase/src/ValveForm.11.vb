@@ -316,7 +316,7 @@ Partial Friend Class ValveForm
                 End If
             Else
                 Select Case .LossType
-                    Case 3 'Blocked valve
+                    Case 3 'Resistance curve: its curve, no K
                         .LossValueUser = 0
                     Case 1
                         .LossValueUser = CommonNumbers.CSingle(TXT_Loss.Text, False, False)

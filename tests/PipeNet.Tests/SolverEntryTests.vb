@@ -40,6 +40,37 @@ Public Class SolverEntryTests
         FORMMDI.MNU_AnalysisFluid()
     End Sub
 
+    ' Opens the property window of junction j from the workspace; Act fills it and opens its curve
+    ' window, where the rise or loss column's parameter and units rows are set to Rows (when
+    ' given, their lists closed on those items), the Points (flow, rise or loss) are typed and
+    ' fitted, and OK is pressed.
+    Private Shared Sub SetCurveInWindow(Of T As Form)(ByVal j As Integer, ByVal Act As Action(Of T), ByVal Points As String()(), Optional ByVal Rows As String() = Nothing)
+        Dialogs.Answer(Of T)(Act)
+        Dialogs.Answer(Of CurveFitConfigurationForm)(
+            Sub(f)
+                PipeFormsTests.ShowTabOf(f.GRD_Data, f.TAB_Data)
+                For Row As Integer = 1 To If(Rows Is Nothing, 0, 2)
+                    f.GRD_Data.StartEditing(Row, 2)
+                    Dim Combo As ComboBox = CType(f.GRD_Data.Editor, ComboBox)
+                    Combo.SelectedIndex = Combo.FindStringExact(Rows(Row - 1))
+                    GetType(ComboBox).GetMethod("OnDropDownClosed", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Combo, {EventArgs.Empty})
+                Next
+                ' Rows 1 and 2 hold the labels and units.
+                For i As Integer = 0 To Points.Length - 1
+                    For Col As Integer = 1 To 2
+                        f.GRD_Data.StartEditing(3 + i, Col)
+                        f.GRD_Data.EditText = Points(i)(Col - 1)
+                        f.GRD_Data.FinishEditing(True)
+                    Next
+                Next
+                f.BTN_PerformCurveFit.PerformClick()
+                f.BTN_OK.PerformClick()
+            End Sub)
+        FORMWorkspace.WorkspaceJctIndex = j
+        OpenSpecWindow()
+        Assert.Empty(Dialogs.Messages)
+    End Sub
+
     ' Pipe 1 of the BuildJunctionModel model (a branch J2) with an additional loss K 3 and each
     ' friction model in turn, pipe 2 smooth. Hand (K 3 + f 50/0.1 on pipe 1):
     '   explicit f 0.02: 0.109650 lbm/s (J2 17.0425 psia);
@@ -135,6 +166,168 @@ Public Class SolverEntryTests
         Assert.True(SolverConverged, SolverMessage)
         Assert.InRange(PipeResults(1).Mdot, 0.063401 * 0.999, 0.063401 * 1.001)
         Assert.InRange(JctResults(j).K, 0.14406 - 0.0001, 0.14406 + 0.0001)
+    End Sub
+
+    ' J1's 20 psia and 68 deg. F given as static, one pipe of 50 ft to 14.7 psia: the pipe starts
+    ' at P0 = P (1 + 0.2 M^2)^3.5, T0 = T (1 + 0.2 M^2) for its inlet Mach number M = V / (1.4 R T
+    ' gc)^0.5. Hand: mdot = 0.188362 lbm/s, V 234.4 ft/s, M 0.2082, P0 20.6134 psia, T0 532.24 R
+    ' (as stagnation pressure 0.177292).
+    <Fact>
+    Public Sub StaticAssignedPressureIsTheStaticPressureAtItsPipe()
+        BuildTwoPressureModel(20, 68, 50, 0.1)
+        Dim j As Integer = JctIndexFromTag(1)
+        SolverTests.SetInWindow(Of PressureJctForm)(j, Sub(f)
+                                                           f.OPT_Stagnation_Static.Checked = True
+                                                           f.BTN_OK.PerformClick()
+                                                       End Sub)
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(PipeResults(1).Mdot, 0.188362 * 0.999, 0.188362 * 1.001)
+        Assert.InRange(JctResults(j).PStagIn, 20.6134 - 0.001, 20.6134 + 0.001)
+    End Sub
+
+    ' Valve J2 on one pipe, K 4, an exit valve to 14.7 psia: pipe 1 and the valve's loss at its
+    ' inlet density. Hand: mdot = 0.147224 lbm/s (Re 153840, f 0.01647), valve inlet 16.4975 psia,
+    ' rho1 0.08438 lbm/ft3, drop 1.7975 psid.
+    <Fact>
+    Public Sub ExitValveDischargesToItsExitPressure()
+        Dim j As Integer = SolverTests.BuildJunctionModel(JunctionTypeEnum.VALVE, 0)
+        SolverTests.SetInWindow(Of ValveForm)(j, Sub(f)
+                                                     f.OPT_Loss_KConstant.Checked = True
+                                                     f.TXT_Loss.Text = "4"
+                                                     f.CHK_ExitValve.Checked = True
+                                                     f.TXT_BackPressure.Text = "14.7"
+                                                     f.CMB_BackPressureUnits.Text = "psia"
+                                                     f.BTN_OK.PerformClick()
+                                                 End Sub)
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(PipeResults(1).Mdot, 0.147224 * 0.999, 0.147224 * 1.001)
+        Assert.InRange(JctResults(j).PStagIn, 16.4975 - 0.002, 16.4975 + 0.002)
+    End Sub
+
+    ' Check valve J2, K 5, with the pressures reversed (J1 14.7, J3 20 psia): it closes, no flow.
+    <Fact>
+    Public Sub CheckValveClosesAgainstItsDirection()
+        Dim j As Integer = SolverTests.BuildJunctionModel(JunctionTypeEnum.CHECK_VALVE, 1)
+        JctObj(JctIndexFromTag(1)).JPresKnown.Pressure = 14.7
+        JctObj(JctIndexFromTag(3)).JPresKnown.Pressure = 20
+        SolverTests.SetInWindow(Of CheckValveForm)(j, Sub(f)
+                                                          f.OPT_Loss_KConstant.Checked = True
+                                                          f.TXT_Loss.Text = "5"
+                                                          f.BTN_OK.PerformClick()
+                                                      End Sub)
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(PipeResults(2).Mdot, -0.000001, 0.000001)
+        Assert.InRange(JctResults(j).PStagOut, 19.999, 20.001)
+    End Sub
+
+    ' Special conditions stored as 2, each junction K 5: a check valve held open, a relief valve
+    ' (set at 30 psia) failed open, a pressure reducing valve (10 psia) fully open without
+    ' control, a heat exchanger (3 Btu/s in) without heat transfer. Each passes the flow of its
+    ' K 5, the screen's of SolverTests: 0.10843 lbm/s; the heat exchanger's outlet stays at the
+    ' inlet temperature.
+    <Fact>
+    Public Sub SpecialConditionsOpenLeaveTheLossOnly()
+        For Each JType As JunctionTypeEnum In {JunctionTypeEnum.CHECK_VALVE, JunctionTypeEnum.RELIEF_VALVE, JunctionTypeEnum.CONTROL_VALVE, JunctionTypeEnum.HEAT_EXCH}
+            If MaxJctIndex > 0 Then
+                ModelSavedFlag = True
+                FORMMDI.MNU_FileNew()
+            End If
+            Dim j As Integer = SolverTests.BuildJunctionModel(JType, 1)
+            Select Case JType
+                Case JunctionTypeEnum.CHECK_VALVE
+                    SolverTests.SetInWindow(Of CheckValveForm)(j, Sub(f)
+                                                                      f.OPT_Loss_KConstant.Checked = True
+                                                                      f.TXT_Loss.Text = "5"
+                                                                      f.OPT_SpecialCondition_Open.Checked = True
+                                                                      f.BTN_OK.PerformClick()
+                                                                  End Sub)
+                Case JunctionTypeEnum.RELIEF_VALVE
+                    SolverTests.SetInWindow(Of ReliefValveForm)(j, Sub(f)
+                                                                       f.OPT_ValveType_Internal.Checked = True
+                                                                       f.OPT_Loss_KConstant.Checked = True
+                                                                       f.TXT_Loss.Text = "5"
+                                                                       f.TXT_Pressure.Text = "30"
+                                                                       Change_ComboBox_ListIndex(f.CMB_PressureUnits, "psia", False, False, False)
+                                                                       f.OPT_SpecialCondition_FailedOpen.Checked = True
+                                                                       f.BTN_OK.PerformClick()
+                                                                   End Sub)
+                Case JunctionTypeEnum.CONTROL_VALVE
+                    SolverTests.SetInWindow(Of ControlValveForm)(j, Sub(f)
+                                                                        f.OPT_ValveType_PRV.Checked = True
+                                                                        f.TXT_Control.Text = "10"
+                                                                        Change_ComboBox_ListIndex(f.CMB_ControlUnits, "psia", False, False, False)
+                                                                        f.OPT_Loss_K.Checked = True
+                                                                        f.TXT_Loss.Text = "5"
+                                                                        f.OPT_SpecialCondition_NoControl.Checked = True
+                                                                        f.BTN_OK.PerformClick()
+                                                                    End Sub)
+                Case JunctionTypeEnum.HEAT_EXCH
+                    SolverTests.SetInWindow(Of HexForm)(j, Sub(f)
+                                                               f.OPT_Loss_KConstant.Checked = True
+                                                               f.TXT_Loss.Text = "5"
+                                                               f.TXT_Thermal_HeatFlowIn.Text = "3"
+                                                               f.CMB_ThermalUnits_HeatFlowIn.Text = "Btu/s"
+                                                               f.OPT_SpecialCondition_NoHeatTransfer.Checked = True
+                                                               f.BTN_OK.PerformClick()
+                                                           End Sub)
+            End Select
+
+            FORMMDI.MNU_AnalysisRun()
+
+            Assert.True(SolverConverged, SolverMessage)
+            Assert.InRange(PipeResults(2).Mdot, 0.10843 * 0.999, 0.10843 * 1.001)
+            Assert.InRange(JctResults(j).TStagOut, 527.6, 527.7)
+        Next
+    End Sub
+
+    ' Assigned flow J2 at the end of pipe 1, 0.1 lbm/s out, loss factor 5: its pressure is the
+    ' pipe end's less 5 (mdot/A)^2 / (2 rho gc) at its density. Hand: pipe end 18.3813 psia (Re
+    ' 104490, f 0.01783), J2 17.3984 psia (rho 0.08899 lbm/ft3, dynamic pressure 0.1966 psid).
+    <Fact>
+    Public Sub AssignedFlowLossFactorTakesItsDrop()
+        Dim j As Integer = SolverTests.BuildJunctionModel(JunctionTypeEnum.FLOW_KNOWN, 0)
+        SolverTests.SetInWindow(Of FlowJctForm)(j, Sub(f)
+                                                       f.OPT_Location_Outflow.Checked = True
+                                                       f.TXT_Flow.Text = "0.1"
+                                                       Change_ComboBox_ListIndex(f.CMB_FlowUnits, "lbm/sec", False, False, False)
+                                                       f.TXT_Loss.Text = "5"
+                                                       f.CMB_Fluid.SelectedIndex = 0
+                                                       f.BTN_OK.PerformClick()
+                                                   End Sub)
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(PipeResults(1).PStag2, 18.3813 - 0.001, 18.3813 + 0.001)
+        Assert.InRange(JctResults(j).PStagIn, 17.3984 - 0.001, 17.3984 + 0.001)
+    End Sub
+
+    ' Valve J2 with a resistance curve dP = 40 mdot^2 (psid, lbm/sec), fitted in its curve window
+    ' to the points (0, 0), (0.1, 0.4), (0.2, 1.6). Hand: mdot = 0.116266 lbm/s (Re 121490, f
+    ' 0.01728), J2 17.8320 -> 17.2913 psia, drop 0.5407 psid.
+    <Fact>
+    Public Sub ValveResistanceCurveTakesItsDrop()
+        Dim j As Integer = SolverTests.BuildJunctionModel(JunctionTypeEnum.VALVE, 1)
+        SetCurveInWindow(Of ValveForm)(j, Sub(f)
+                                              f.OPT_Loss_ResistanceCurve.Checked = True
+                                              f.BTN_Constants.PerformClick()
+                                              f.BTN_OK.PerformClick()
+                                          End Sub, {New String() {"0", "0"}, New String() {"0.1", "0.4"}, New String() {"0.2", "1.6"}})
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(PipeResults(1).Mdot, 0.116266 * 0.999, 0.116266 * 1.001)
+        Assert.InRange(JctResults(j).PStagIn - JctResults(j).PStagOut, 0.5407 - 0.001, 0.5407 + 0.001)
     End Sub
 
     ' One pipe, 100 ft of 0.1 ft, 20 to 14.7 psia, a helical tube on a 6 inch coil (d/Dc = 0.2):
