@@ -490,7 +490,8 @@ Partial Module SolveMod
 
     ''' <summary>
     ''' Rise across the pump or compressor junction JctIndex at mass flow Mdot (lbm/sec) from the
-    ''' curve of its configuration in use: psid with PressureRise True, else feet of head. Speed is
+    ''' curve of its configuration in use (a head curve in its length units, at the System
+    ''' Properties' gravity): psid with PressureRise True, else feet of head. Speed is
     ''' in percent of the curve's speed; when it is -1 the junction's own speed is taken with
     ''' UseJunctionSpeed, else the curve's. The affinity laws scale the curve (flow by the speed
     ''' ratio, head by its square). Density (lbm/ft3) is the fluid's when given; -1 takes the
@@ -526,9 +527,11 @@ Partial Module SolveMod
         Else
             Flow = Mdot / Rho * Convert_From_CFS(Pump.FlowUnits)
         End If
-        Head = Pump.CalcHeadRise(Pump.CurrentConfig, Flow / Ratio, CSng(Rho), 1.0F) * Ratio * Ratio
+        Head = Pump.CalcHeadRise(Pump.CurrentConfig, Flow / Ratio, CSng(Rho), CSng(G / GC)) * Ratio * Ratio
+        'a curve of head in its own length units (CalcHeadRise gives a pressure curve's in feet)
+        If Pump.PressureType = 0 And UnitsExist(Pump.PressureUnits) Then Head = Head * Convert_To_Feet(Pump.PressureUnits)
 
-        If PressureRise Then Return CSng(Head * Rho / 144.0)
+        If PressureRise Then Return CSng(Head * Rho * G / GC / 144.0)
         Return CSng(Head)
     End Function
 

@@ -96,7 +96,7 @@ Module SolveMod
         Dim Efficiency As Double 'pump or compressor: overall efficiency, a fraction
     End Structure
 
-    ''' <summary>Gravitational acceleration, ft/s2.</summary>
+    ''' <summary>Gravitational acceleration, ft/s2: the System Properties' (RunSolver).</summary>
     Public G As Single = 32.174
     Private Const GC As Double = 32.174 'lbm-ft/lbf-s2
     Private Const R_UNIVERSAL As Double = 1545.349 'ft-lbf/lbmol-R
@@ -236,6 +236,10 @@ Module SolveMod
         End If
 
         Try
+            'the System Properties' gravitational acceleration (in g's)
+            G = CSng(GC * If(SystemData.AccelerationSource = 0 And SystemData.Gravity > 0, SystemData.Gravity, 1))
+            'the fluid's standard and normal densities, for the flows the junctions give in standard or normal volume units
+            Call SetupFluidModel(True)
             Call SetupBasicInternalJctArrays()
             Call SetupFluidModel()
             If Not BuildNetwork(Msg) Then
@@ -479,9 +483,12 @@ Module SolveMod
     ''' (ideal gas, constant Z, Redlich-Kwong or the three-parameter generalized virial form on its
     ''' critical constants, or its density table), with its viscosity and specific heat curves. A
     ''' fluid without data is air (nitrogen by name). The specific heat and its ratio (the user's
-    ''' ratio when given) are those at the mean state of the known-pressure junctions.
+    ''' ratio when given) are those at the mean state of the known-pressure junctions. The
+    ''' densities of standard and normal volume units (STP_DENSITY, NORMAL_DENSITY) are the gas's
+    ''' at the System Properties' standard conditions and at 0 deg. C and 1 atm; StandardOnly
+    ''' stops there, before the junctions' solver data are set up.
     ''' </summary>
-    Private Sub SetupFluidModel()
+    Private Sub SetupFluidModel(Optional ByVal StandardOnly As Boolean = False)
         Dim MW, PRef, TRef, Rho, Mu As Double
         Dim FluidName As String = ""
         Dim j, NumRef As Integer
@@ -536,6 +543,17 @@ Module SolveMod
             FluidSutherlandS = 110.4
         End If
         FluidRg = R_UNIVERSAL / MW
+        'densities (lbm/ft3) of the gas at the System Properties' standard conditions and at the
+        'normal conditions (0 deg. C, 1 atm), of the flows in standard or normal volume units
+        With SystemData
+            If UnitsExist(.STPPressureUnits) And UnitsExist(.STPTemperatureUnits) Then
+                PRef = ConvertPressure(.STPPressure, .STPPressureUnits, "psia", -1)
+                TRef = ConvertTemperature(.STPTemperature, .STPTemperatureUnits, "deg. R")
+                STP_DENSITY = CSng(PRef * 144 / (GasZ(PRef, TRef) * FluidRg * TRef))
+            End If
+        End With
+        NORMAL_DENSITY = CSng(14.696 * 144 / (GasZ(14.696, 491.67) * FluidRg * 491.67))
+        If StandardOnly Then Exit Sub
 
         PRef = 0 : TRef = 0 : NumRef = 0
         For j = 1 To MaxJctIndex
@@ -1262,9 +1280,10 @@ Module SolveMod
     ''' Mass flow (lbm/sec, positive from ElemFrom to ElemTo) through element e for the end
     ''' pressures Pa and Pb (psia). Pipes follow isothermal compressible flow with friction,
     ''' fittings, acceleration and the weight of the gas:
-    '''   Pa^2 - Pb^2 - 2 Pm^2 dz/(Z R T) = (G^2 Z R T / gc) (f L/D + K + 2 ln(Pup/Pdown)),  G = mdot / A
-    ''' with Z R T = Pm / rho of the fluid at the mean pressure Pm and the upstream temperature, and
-    ''' the friction factor iterated on the Reynolds number. A junction loss uses
+    '''   Pa^2 - Pb^2 - 2 Pm^2 (g/gc) dz/(Z R T) = (G^2 Z R T / gc) (f L/D + K + 2 ln(Pup/Pdown)),  G = mdot / A
+    ''' with Z R T = Pm / rho of the fluid at the mean pressure Pm and the upstream temperature, g
+    ''' the System Properties' gravity, D the diameter less its ID reduction, and the friction
+    ''' factor (PipeFrictionFactor) iterated on the Reynolds number. A junction loss uses
     ''' dP = K G^2 / (2 rho_up gc), or its pressure drop law (LawFlow); a pump gives its flow by
     ''' PumpFlow, a control valve by ControlValveFlow and a relief valve by ReliefValveFlow from
     ''' the flow of its fully open loss (a steep line when it has none); a check valve passes no
@@ -1318,7 +1337,7 @@ Module SolveMod
         Else
             Tup = NodeT(ElemTo(e))
         End If
-        S = PaF * PaF - PbF * PbF - 2 * PmF * Dz * FluidDensity(PmF / 144, Tup)
+        S = PaF * PaF - PbF * PbF - 2 * PmF * Dz * FluidDensity(PmF / 144, Tup) * G / GC
         Sgn = Math.Sign(S)
         If Sgn = 0 Then
             Return 0
@@ -1656,13 +1675,17 @@ Module SolveMod
     ''' (variable speed, ControlType 1 volumetric flow, 2 mass flow, 4 discharge pressure, 6
     ''' suction pressure) holds its set flow, or its pressure by a steep line; with ControlIfExceeded
     ''' 1 it controls only when the set point is exceeded at the entered speed and 2 only when that
-    ''' falls below it (else it runs at the entered speed).
+    ''' falls below it (else it runs at the entered speed). A station with a check valve at its
+    ''' discharge (IntegralCheckValve) passes no reverse flow.
     ''' </summary>
-    Private Function PumpFlow(ByVal j As Integer, ByVal Pa As Double, ByVal Pb As Double) As Double
+    Private Function PumpFlow(ByVal j As Integer, ByVal Pa As Double, ByVal Pb As Double, Optional ByVal Checked As Boolean = True) As Double
         Dim Pump As CJctPump = JctObj(j).JPump
         Dim DP As Double = Pb - Pa
         Dim Rho As Double = JctInletDensity(j, Pa)
         Dim MSet, MCurve As Double
+
+        'a check valve at the discharge lets no flow back through the station
+        If Checked And Pump.IntegralCheckValve Then Return Math.Max(PumpFlow(j, Pa, Pb, False), 0)
 
         Select Case Pump.PumpType
             Case 1 : Return Pump.NumberParallelPumps * Pump.CompressorDesignFlowVol(diaChangeEnum.diaSolver) * CSng(Rho)

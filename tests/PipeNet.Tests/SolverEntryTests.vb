@@ -330,6 +330,48 @@ Public Class SolverEntryTests
         Assert.InRange(JctResults(j).PStagIn - JctResults(j).PStagOut, 0.5407 - 0.001, 0.5407 + 0.001)
     End Sub
 
+    ' Compressor J2 of a fixed 4 psid rise with a check valve at its discharge, 20 psia before it
+    ' and 25 psia after: 24 psia cannot reach 25, and the check valve lets nothing back: no flow.
+    <Fact>
+    Public Sub CompressorCheckValveStopsReverseFlow()
+        Dim j As Integer = SolverTests.BuildJunctionModel(JunctionTypeEnum.PUMP, 1)
+        JctObj(JctIndexFromTag(3)).JPresKnown.Pressure = 25
+        SolverTests.SetInWindow(Of PumpForm)(j, Sub(f)
+                                                    f.OPT_Type_PressureRiseFixed.Checked = True
+                                                    f.TXT_AssignedFlowPressure.Text = "4"
+                                                    Change_ComboBox_ListIndex(f.CMB_FlowPressureUnits, "psid", False, False, False)
+                                                    f.CHK_CheckValve.Checked = True
+                                                    f.BTN_OK.PerformClick()
+                                                End Sub)
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(PipeResults(1).Mdot, -0.000001, 0.000001)
+    End Sub
+
+    ' Compressor J2 between 14.7 and 14.7 psia, its curve the head H = 1200 - 20000 mdot^2
+    ' (meters, lbm/sec; the points (0, 1200), (0.1, 1000), (0.2, 400)) typed in its curve window,
+    ' adiabatic: rise rho1 g H / gc, outlet at T1 r^(0.4/1.4), at which pipe 2 carries the gas.
+    ' Hand: mdot = 0.061628 lbm/s, H 1124.0 m = 3687.8 ft at rho1 0.07052 lbm/ft3, 13.7873 ->
+    ' 15.5933 psia, outlet 546.56 R (the same numbers as feet: 0.033636).
+    <Fact>
+    Public Sub CompressorHeadCurveInMetresGivesItsRise()
+        Dim j As Integer = SolverTests.BuildJunctionModel(JunctionTypeEnum.PUMP, 1)
+        JctObj(JctIndexFromTag(1)).JPresKnown.Pressure = 14.7
+        SetCurveInWindow(Of PumpForm)(j, Sub(f)
+                                             f.BTN_PumpConfig.PerformClick()
+                                             f.BTN_OK.PerformClick()
+                                         End Sub, {New String() {"0", "1200"}, New String() {"0.1", "1000"}, New String() {"0.2", "400"}}, {"Head", "meters"})
+        Assert.Equal("meters", JctObj(j).JPump.PressureUnits)
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(PipeResults(1).Mdot, 0.061628 * 0.999, 0.061628 * 1.001)
+        Assert.InRange(JctResults(j).PStagOut, 15.5933 - 0.002, 15.5933 + 0.002)
+    End Sub
+
     ' One pipe, 100 ft of 0.1 ft, 20 to 14.7 psia, a helical tube on a 6 inch coil (d/Dc = 0.2):
     ' Ito's turbulent coil friction f_c = f (Re (d/Dc)^2)^(1/20). Hand: Re 102890, f 0.01788 x
     ' 1.5161 = 0.02711, mdot = 0.098466 lbm/s (straight 0.123277).
@@ -349,6 +391,30 @@ Public Class SolverEntryTests
         Assert.InRange(PipeResults(1).Mdot, 0.098466 * 0.999, 0.098466 * 1.001)
     End Sub
 
+    ' J1 24 psia at 0 ft, J2 15 psia at 2500 ft (its window), 1800 ft of 0.12 ft pipe (A =
+    ' 0.011310 ft2), 0.35 g in System Properties: the elevation term 2 Pm^2 (0.35) dz / (Z R T),
+    ' Pm = 19.5 psia, rho_m 0.09983 lbm/ft3 (Z 0.99931), 0.6066 psi. Hand: Re 48710, f 0.02101,
+    ' mdot = 0.056047 lbm/s (at 1 g 0.051679).
+    <Fact>
+    Public Sub SystemGravityScalesTheElevationTerm()
+        BuildTwoPressureModel(24, 68, 1800, 0.12)
+        JctObj(JctIndexFromTag(2)).JPresKnown.Pressure = 15
+        SolverTests.SetInWindow(Of PressureJctForm)(JctIndexFromTag(2), Sub(f)
+                                                                          f.TXT_Elevation.Text = "2500"
+                                                                          Change_ComboBox_ListIndex(f.CMB_ElevationUnits, "feet", False, False, False)
+                                                                          f.BTN_OK.PerformClick()
+                                                                      End Sub)
+        SetSystemProperties(Sub(f)
+                                f.TXT_Gravity.Text = "0.35"
+                                f.BTN_OK.PerformClick()
+                            End Sub)
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(PipeResults(1).Mdot, 0.056047 * 0.999, 0.056047 * 1.001)
+    End Sub
+
     ' 14.92 to 14.7 psia, 60 ft of 0.025 ft pipe (A = 4.9087E-4 ft2), laminar below Re 5000 and
     ' turbulent above 9000 in System Properties. Hand: laminar f = 64/Re at Re 4215 (0.01518),
     ' mdot = 0.0010105 lbm/s (with 2300 and 4000: 0.0006952 at Re 2900).
@@ -365,6 +431,33 @@ Public Class SolverEntryTests
 
         Assert.True(SolverConverged, SolverMessage)
         Assert.InRange(PipeResults(1).Mdot, 0.0010105 * 0.999, 0.0010105 * 1.001)
+    End Sub
+
+    ' Assigned flow J2 of 40 scfm out of pipe 1, standard conditions 15 deg. C and 101.325 kPa
+    ' (14.69595 psia, 518.67 R) in System Properties: the air's density there, 14.69595 x 144 /
+    ' (0.999426 x 53.343 x 518.67) = 0.076532 lbm/ft3, gives 40/60 x 0.076532 = 0.051021 lbm/s.
+    <Fact>
+    Public Sub StandardVolumeFlowTakesTheStandardDensity()
+        Dim j As Integer = SolverTests.BuildJunctionModel(JunctionTypeEnum.FLOW_KNOWN, 0)
+        SolverTests.SetInWindow(Of FlowJctForm)(j, Sub(f)
+                                                       f.OPT_Location_Outflow.Checked = True
+                                                       f.TXT_Flow.Text = "40"
+                                                       Change_ComboBox_ListIndex(f.CMB_FlowUnits, "scfm", False, False, False)
+                                                       f.CMB_Fluid.SelectedIndex = 0
+                                                       f.BTN_OK.PerformClick()
+                                                   End Sub)
+        SetSystemProperties(Sub(f)
+                                f.TXT_STPTemperature.Text = "15"
+                                Change_ComboBox_ListIndex(f.CMB_STPTemperatureUnits, "deg. C", False, False, False)
+                                f.TXT_STPPressure.Text = "101.325"
+                                Change_ComboBox_ListIndex(f.CMB_STPPressureUnits, "kPa", False, False, False)
+                                f.BTN_OK.PerformClick()
+                            End Sub)
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(PipeResults(1).Mdot, 0.051021 * 0.999, 0.051021 * 1.001)
     End Sub
 
 End Class
