@@ -152,9 +152,9 @@ Partial Module SolveMod
                 Case PipeOutputParameters.OUT_PIPE_RN_IN, PipeOutputParameters.OUT_PIPE_RN_OUT, PipeOutputParameters.OUT_PIPE_RN_AVG : Return .Re
                 Case PipeOutputParameters.OUT_PIPE_Z_IN, PipeOutputParameters.OUT_PIPE_Z_OUT, PipeOutputParameters.OUT_PIPE_Z_AVG : Return 1
                 Case PipeOutputParameters.OUT_PIPE_GAMMA_IN, PipeOutputParameters.OUT_PIPE_GAMMA_OUT, PipeOutputParameters.OUT_PIPE_GAMMA_AVG : Return FluidGamma
-                Case PipeOutputParameters.OUT_PIPE_KF : Return SafeDiv(.Ff * L, PipeObj(p).IDFeet(diaChangeEnum.diaSolver))
+                Case PipeOutputParameters.OUT_PIPE_KF : Return SafeDiv(.Ff * L, PipeObj(p).IDFeet(diaChangeEnum.diaSolverReduced))
                 Case PipeOutputParameters.OUT_PIPE_KC : Return .KFittings
-                Case PipeOutputParameters.OUT_PIPE_KTOTAL : Return SafeDiv(.Ff * L, PipeObj(p).IDFeet(diaChangeEnum.diaSolver)) + .KFittings
+                Case PipeOutputParameters.OUT_PIPE_KTOTAL : Return SafeDiv(.Ff * L, PipeObj(p).IDFeet(diaChangeEnum.diaSolverReduced)) + .KFittings
                 Case PipeOutputParameters.OUT_PIPE_L : Kind = ValueKindEnum.kLength : Return L
                 Case PipeOutputParameters.OUT_PIPE_D : Kind = ValueKindEnum.kLength : Return PipeObj(p).IDFeet(diaChangeEnum.diaSolver)
                 Case PipeOutputParameters.OUT_PIPE_AREA : Kind = ValueKindEnum.kArea : Return PipeObj(p).Area(diaChangeEnum.diaSolver)
@@ -176,8 +176,8 @@ Partial Module SolveMod
                 'heat transfer: the heat into the gas (its flux on the inner wall area), the coefficients and the
                 'temperatures of the resistance grid (the inner wall, the outer-most surface; N/A without the grid)
                 Case PipeOutputParameters.OUT_PIPE_QRATE : Kind = ValueKindEnum.kHeatRate : Return .Q
-                Case PipeOutputParameters.OUT_PIPE_QFLUX : Kind = ValueKindEnum.kHeatFlux : Return SafeDiv(.Q, Math.PI * PipeObj(p).IDFeet(diaChangeEnum.diaSolver) * L)
-                Case PipeOutputParameters.OUT_PIPE_HTAREA : Kind = ValueKindEnum.kArea : Return Math.PI * PipeObj(p).IDFeet(diaChangeEnum.diaSolver) * L
+                Case PipeOutputParameters.OUT_PIPE_QFLUX : Kind = ValueKindEnum.kHeatFlux : Return SafeDiv(.Q, Math.PI * PipeObj(p).IDFeet(diaChangeEnum.diaSolverReduced) * L)
+                Case PipeOutputParameters.OUT_PIPE_HTAREA : Kind = ValueKindEnum.kArea : Return Math.PI * PipeObj(p).IDFeet(diaChangeEnum.diaSolverReduced) * L
                 Case PipeOutputParameters.OUT_PIPE_HCONV_INT : Kind = ValueKindEnum.kConvection : Return .HConv
                 Case PipeOutputParameters.OUT_PIPE_U_TOT : Kind = ValueKindEnum.kConvection : Return .UTot
                 Case PipeOutputParameters.OUT_PIPE_TAMB
@@ -257,7 +257,7 @@ Partial Module SolveMod
                 Case JctOutputParameters.OUT_JCT_EQIV_LEN
                     Dim p As Integer = JctObj(j).PipeIndex(1)
                     Kind = ValueKindEnum.kLength
-                    If p > 0 And p <= PipeResults.GetUpperBound(0) Then Return SafeDiv(.K * PipeObj(p).IDFeet(diaChangeEnum.diaSolver), PipeResults(p).Ff)
+                    If p > 0 And p <= PipeResults.GetUpperBound(0) Then Return SafeDiv(.K * PipeObj(p).IDFeet(diaChangeEnum.diaSolverReduced), PipeResults(p).Ff)
                     Return 0
                 Case Else
                     Return 0
@@ -579,7 +579,8 @@ Partial Module SolveMod
 
     ''' <summary>
     ''' Rise across the pump or compressor junction JctIndex at mass flow Mdot (lbm/sec) from the
-    ''' curve of its configuration in use: psid with PressureRise True, else feet of head. Speed is
+    ''' curve of its configuration in use (a head curve in its length units, at the System
+    ''' Properties' gravity): psid with PressureRise True, else feet of head. Speed is
     ''' in percent of the curve's speed; when it is -1 the junction's own speed is taken with
     ''' UseJunctionSpeed, else the curve's. The affinity laws scale the curve (flow by the speed
     ''' ratio, head by its square). Density (lbm/ft3) is the fluid's when given; -1 takes the
@@ -615,9 +616,11 @@ Partial Module SolveMod
         Else
             Flow = Mdot / Rho * Convert_From_CFS(Pump.FlowUnits)
         End If
-        Head = Pump.CalcHeadRise(Pump.CurrentConfig, Flow / Ratio, CSng(Rho), 1.0F) * Ratio * Ratio
+        Head = Pump.CalcHeadRise(Pump.CurrentConfig, Flow / Ratio, CSng(Rho), CSng(G / GC)) * Ratio * Ratio
+        'a curve of head in its own length units (CalcHeadRise gives a pressure curve's in feet)
+        If Pump.PressureType = 0 And UnitsExist(Pump.PressureUnits) Then Head = Head * Convert_To_Feet(Pump.PressureUnits)
 
-        If PressureRise Then Return CSng(Head * Rho / 144.0)
+        If PressureRise Then Return CSng(Head * Rho * G / GC / 144.0)
         Return CSng(Head)
     End Function
 

@@ -66,7 +66,7 @@ Partial Module SolveMod
         Dim Side As Integer
 
         M = Guess
-        If M <= 0 Then M = Math.Max(0.1 * PipeObj(p).Area(diaChangeEnum.diaSolver) * Math.Sqrt(2 * FluidDensity(P0Up, T0Up) * GC * Math.Abs(P0Up - PDown) * 144), 0.000001)
+        If M <= 0 Then M = Math.Max(0.1 * PipeObj(p).Area(diaChangeEnum.diaSolverReduced) * Math.Sqrt(2 * FluidDensity(P0Up, T0Up) * GC * Math.Abs(P0Up - PDown) * 144), 0.000001)
         Choked = False
         For i As Integer = 1 To 300
             If PipeState(p, M, P0Up, T0Up, Reverse, S) Then
@@ -124,8 +124,8 @@ Partial Module SolveMod
 
         S = New PipeStateInfo
         With PipeObj(p)
-            D = .IDFeet(diaChangeEnum.diaSolver)
-            A = .Area(diaChangeEnum.diaSolver)
+            D = .IDFeet(diaChangeEnum.diaSolverReduced)
+            A = .Area(diaChangeEnum.diaSolverReduced)
             L = .LengthTotalFeet
             C.GDz = G / GC * (.PipeElevationFeet(2) - .PipeElevationFeet(1)) / L * If(Reverse, -1, 1)
         End With
@@ -235,7 +235,7 @@ Partial Module SolveMod
     ''' flow is more. The ends' static states are those of their stagnation pressures at TIso.
     ''' </summary>
     Private Function IsothermalLaw(ByVal p As Integer, ByVal Mdot As Double, ByVal P0In As Double, ByVal T0In As Double, ByVal K As Double, ByRef C As MarchStepInfo, ByRef S As PipeStateInfo) As Boolean
-        Dim A As Double = PipeObj(p).Area(diaChangeEnum.diaSolver)
+        Dim A As Double = PipeObj(p).Area(diaChangeEnum.diaSolverReduced)
         Dim FLD As Double
         Dim P1 As Double = P0In * 144
         Dim DzL As Double = C.GDz * PipeObj(p).LengthTotalFeet
@@ -248,7 +248,7 @@ Partial Module SolveMod
                                               End Function
 
         S.Ff = PipeFf(p, Mdot, C.TIso, P0In)
-        FLD = S.Ff * PipeObj(p).LengthTotalFeet / PipeObj(p).IDFeet(diaChangeEnum.diaSolver) + K
+        FLD = S.Ff * PipeObj(p).LengthTotalFeet / PipeObj(p).IDFeet(diaChangeEnum.diaSolverReduced) + K
         Lo = Mdot / A * Math.Sqrt(P1 / (FluidDensity(P0In, C.TIso) * GC))
         If Lo >= P1 OrElse Law(Lo) < 0 Then Return False
         Hi = P1
@@ -298,12 +298,11 @@ Partial Module SolveMod
 
     ''' <summary>
     ''' Darcy friction factor of pipe p at the flow Mdot (lbm/sec) and the gas's static state T
-    ''' (deg. R), PSt (psia): FrictionFactor at its Reynolds number mdot D / (A mu).
+    ''' (deg. R), PSt (psia): PipeFrictionFactor at its Reynolds number mdot D / (A mu).
     ''' </summary>
     Private Function PipeFf(ByVal p As Integer, ByVal Mdot As Double, ByVal T As Double, ByVal PSt As Double) As Double
         With PipeObj(p)
-            Dim D As Double = .IDFeet(diaChangeEnum.diaSolver)
-            Return FrictionFactor(Mdot * D / (.Area(diaChangeEnum.diaSolver) * GasViscosity(T, PSt)), .eps(diaChangeEnum.diaSolver) / D)
+            Return PipeFrictionFactor(p, Mdot * .IDFeet(diaChangeEnum.diaSolverReduced) / (.Area(diaChangeEnum.diaSolverReduced) * GasViscosity(T, PSt)))
         End With
     End Function
 
@@ -395,7 +394,7 @@ Partial Module SolveMod
 
         C.QConst = 0 : C.UA = 0 : C.TAmb = T0
         With PipeObj(p)
-            D = .IDFeet(diaChangeEnum.diaSolver)
+            D = .IDFeet(diaChangeEnum.diaSolverReduced)
             Select Case .HeatTransferModel
                 Case 3 : If UnitsExist(.U_Units) Then C.QConst = .PipeHeatFlux * Math.PI * D * If(.HTAreaRatio > 0, .HTAreaRatio, 1)
                 Case 4 : If UnitsExist(.U_Units) Then C.QConst = .PipeHeatRate / .LengthTotalFeet
@@ -407,7 +406,7 @@ Partial Module SolveMod
                         Hc = .InternalConvectionCoefUser
                         If .HTResistance(1).ConductivitySourceType <> 0 Then
                             Mu = GasViscosity(T, PSt)
-                            Re = Mdot * D / (.Area(diaChangeEnum.diaSolver) * Mu)
+                            Re = Mdot * D / (.Area(diaChangeEnum.diaSolverReduced) * Mu)
                             Kc = FluidConductivity(T, PSt)
                             Pr = Mu * GasCp() / Kc
                             If Re < 2300 Then

@@ -102,7 +102,7 @@ Module SolveMod
         Dim Choked As Boolean 'its loss passing the sonic flow of its CdA (ChokedJctFlow)
     End Structure
 
-    ''' <summary>Gravitational acceleration, ft/s2.</summary>
+    ''' <summary>Gravitational acceleration, ft/s2: the System Properties' (RunSolver).</summary>
     Public G As Single = 32.174
     Private Const GC As Double = 32.174 'lbm-ft/lbf-s2
     Private Const R_UNIVERSAL As Double = 1545.349 'ft-lbf/lbmol-R
@@ -248,6 +248,10 @@ Module SolveMod
         End If
 
         Try
+            'the System Properties' gravitational acceleration (in g's)
+            G = CSng(GC * If(SystemData.AccelerationSource = 0 And SystemData.Gravity > 0, SystemData.Gravity, 1))
+            'the fluid's standard and normal densities, for the flows the junctions give in standard or normal volume units
+            Call SetupFluidModel(True)
             Call SetupBasicInternalJctArrays()
             Call SetupFluidModel()
             If Not BuildNetwork(Msg) Then
@@ -503,9 +507,12 @@ Module SolveMod
     ''' (ideal gas, constant Z, Redlich-Kwong or the three-parameter generalized virial form on its
     ''' critical constants, or its density table), with its viscosity and specific heat curves. A
     ''' fluid without data is air (nitrogen by name). The specific heat and its ratio (the user's
-    ''' ratio when given) are those at the mean state of the known-pressure junctions.
+    ''' ratio when given) are those at the mean state of the known-pressure junctions. The
+    ''' densities of standard and normal volume units (STP_DENSITY, NORMAL_DENSITY) are the gas's
+    ''' at the System Properties' standard conditions and at 0 deg. C and 1 atm; StandardOnly
+    ''' stops there, before the junctions' solver data are set up.
     ''' </summary>
-    Private Sub SetupFluidModel()
+    Private Sub SetupFluidModel(Optional ByVal StandardOnly As Boolean = False)
         Dim MW, PRef, TRef, Rho, Mu As Double
         Dim FluidName As String = ""
         Dim j, NumRef As Integer
@@ -560,6 +567,17 @@ Module SolveMod
             FluidSutherlandS = 110.4
         End If
         FluidRg = R_UNIVERSAL / MW
+        'densities (lbm/ft3) of the gas at the System Properties' standard conditions and at the
+        'normal conditions (0 deg. C, 1 atm), of the flows in standard or normal volume units
+        With SystemData
+            If UnitsExist(.STPPressureUnits) And UnitsExist(.STPTemperatureUnits) Then
+                PRef = ConvertPressure(.STPPressure, .STPPressureUnits, "psia", -1)
+                TRef = ConvertTemperature(.STPTemperature, .STPTemperatureUnits, "deg. R")
+                STP_DENSITY = CSng(PRef * 144 / (GasZ(PRef, TRef) * FluidRg * TRef))
+            End If
+        End With
+        NORMAL_DENSITY = CSng(14.696 * 144 / (GasZ(14.696, 491.67) * FluidRg * 491.67))
+        If StandardOnly Then Exit Sub
 
         PRef = 0 : TRef = 0 : NumRef = 0
         For j = 1 To MaxJctIndex
@@ -706,9 +724,10 @@ Module SolveMod
     ''' outlet side. Tanks and assigned-pressure junctions fix their node pressure; assigned-flow
     ''' junctions add an external flow; a junction that discharges to a known pressure
     ''' (ExitBoundary) gets a fixed node at that pressure and its loss or relief valve as an
-    ''' element to it; a tee or wye with the detailed loss model, and a branch with a K for any of
-    ''' its pipes, gets a node at each pipe's end, joined to its own node by a leg element that
-    ''' takes the loss of that leg (UpdateTeeLosses).
+    ''' element to it; a tee or wye with the detailed loss model, a branch with a K for any of
+    ''' its pipes and an assigned flow with a loss factor get a node at each pipe's end, joined to
+    ''' their own node by a leg element that takes the loss of that leg (UpdateTeeLosses). A
+    ''' junction closed by its special condition (IsJctClosed) gets no element.
     ''' </summary>
     Private Function BuildNetwork(ByRef Msg As String) As Boolean
         Dim j, p, n, e As Integer
@@ -798,7 +817,7 @@ Module SolveMod
                 PSum += NodeP(n)
                 If NodeT(n) > 0 Then TSum += NodeT(n)
             End If
-            If JctObj(j).NumberOfPipes > 0 AndAlso JctObj(j).SpecialConditionSolver <= 0 AndAlso ExitBoundary(j, PExit, TExit) Then
+            If JctObj(j).NumberOfPipes > 0 AndAlso Not IsJctClosed(j) AndAlso ExitBoundary(j, PExit, TExit) Then
                 NumNodes += 1
                 JctNodeExit(j) = NumNodes
                 NodeJct(NumNodes) = j
@@ -823,11 +842,13 @@ Module SolveMod
             If NodeFixed(JctNodeIn(j)) Then Continue For
             If JctNodeExit(j) > 0 Then Continue For
             K = JunctionLossK(j, IsLaw)
-            Dim IsPump As Boolean = JctObj(j).JctType = JunctionTypeEnum.PUMP AndAlso JctObj(j).JPump.PumpType <= 5
+            'a pump off with the flow through it, a control valve fully open and a relief valve failed open (special condition 2) are their loss only
+            Dim IsOpen As Boolean = JctObj(j).SpecialConditionSolver = 2
+            Dim IsPump As Boolean = JctObj(j).JctType = JunctionTypeEnum.PUMP AndAlso JctObj(j).JPump.PumpType <= 5 AndAlso Not IsOpen
             'pressure reducing, pressure sustaining, flow control and constant pressure drop valves
-            Dim IsControl As Boolean = JctObj(j).JctType = JunctionTypeEnum.CONTROL_VALVE AndAlso JctObj(j).JControlValve.ValveType <= 3
-            Dim IsRelief As Boolean = JctObj(j).JctType = JunctionTypeEnum.RELIEF_VALVE AndAlso JctObj(j).JReliefValve.ValveType <> 3
-            If K > 0 Or IsLaw Or IsPump Or IsControl Or IsRelief Or JctObj(j).SpecialConditionSolver > 0 Then
+            Dim IsControl As Boolean = JctObj(j).JctType = JunctionTypeEnum.CONTROL_VALVE AndAlso JctObj(j).JControlValve.ValveType <= 3 AndAlso Not IsOpen
+            Dim IsRelief As Boolean = JctObj(j).JctType = JunctionTypeEnum.RELIEF_VALVE AndAlso JctObj(j).JReliefValve.ValveType <> 3 AndAlso Not IsOpen
+            If K > 0 Or IsLaw Or IsPump Or IsControl Or IsRelief Or IsJctClosed(j) Then
                 InPipe = JctObj(j).PipeIndex(1)
                 OutPipe = JctObj(j).PipeIndex(2)
                 If PipeObj(OutPipe).DownstreamJctIndex = j And PipeObj(InPipe).UpstreamJctIndex = j Then
@@ -839,7 +860,7 @@ Module SolveMod
                 NodeJct(NumNodes) = j
                 NodeElev(NumNodes) = JctObj(j).JctElevation(2)
                 'the second node belongs to the outlet pipe
-                If JctObj(j).SpecialConditionSolver <= 0 Then
+                If Not IsJctClosed(j) Then
                     NumElems += 1
                     ElemKind(NumElems) = If(IsPump, 3, If(IsControl, 4, If(IsRelief, 5, 2)))
                     ElemObj(NumElems) = j
@@ -847,7 +868,7 @@ Module SolveMod
                     ElemTo(NumElems) = JctNodeOut(j)
                     ElemK(NumElems) = K
                     ElemLaw(NumElems) = IsLaw
-                    ElemArea(NumElems) = Math.Min(PipeObj(InPipe).Area(diaChangeEnum.diaSolver), PipeObj(OutPipe).Area(diaChangeEnum.diaSolver))
+                    ElemArea(NumElems) = Math.Min(PipeObj(InPipe).Area(diaChangeEnum.diaSolverReduced), PipeObj(OutPipe).Area(diaChangeEnum.diaSolverReduced))
                     ElemCdA(NumElems) = JctChokeArea(j)
                 End If
             End If
@@ -858,7 +879,7 @@ Module SolveMod
             If JctObj(j) Is Nothing Then Continue For
             If JctNodeExit(j) > 0 Then
                 NumElems += 1
-                ElemKind(NumElems) = If(JctObj(j).JctType = JunctionTypeEnum.RELIEF_VALVE, 5, 2)
+                ElemKind(NumElems) = If(JctObj(j).JctType = JunctionTypeEnum.RELIEF_VALVE And JctObj(j).SpecialConditionSolver <> 2, 5, 2)
                 ElemObj(NumElems) = j
                 ElemFrom(NumElems) = JctNodeIn(j)
                 ElemTo(NumElems) = JctNodeExit(j)
@@ -867,9 +888,9 @@ Module SolveMod
                 ElemArea(NumElems) = JctLossArea(j)
                 ElemCdA(NumElems) = JctChokeArea(j)
             End If
-            'tee or wye legs, and the legs of the pipes of a branch, assigned pressure, tank or spray with a K
-            If (JctObj(j).JctType = JunctionTypeEnum.TEE_AND_WYE AndAlso JctObj(j).NumberOfPipes = 3 AndAlso JctObj(j).JTeeWye.LossType = 1) Or ((JctObj(j).JctType = JunctionTypeEnum.BRANCH Or JctObj(j).JctType = JunctionTypeEnum.PRESSURE_KNOWN Or JctObj(j).JctType = JunctionTypeEnum.TANK Or JctObj(j).JctType = JunctionTypeEnum.SPRAY) AndAlso Enumerable.Range(1, JctObj(j).NumberOfPipes).Any(Function(i) JctObj(j).SpecificJunctionType.K_In(i) > 0 Or JctObj(j).SpecificJunctionType.K_Out(i) > 0)) Then
-                If JctObj(j).SpecialConditionSolver > 0 Then Continue For
+            'tee or wye legs, and the legs of the pipes of a branch, assigned pressure, tank or spray with a K and of an assigned flow with its loss factor
+            If (JctObj(j).JctType = JunctionTypeEnum.TEE_AND_WYE AndAlso JctObj(j).NumberOfPipes = 3 AndAlso JctObj(j).JTeeWye.LossType = 1) Or ((JctObj(j).JctType = JunctionTypeEnum.BRANCH Or JctObj(j).JctType = JunctionTypeEnum.PRESSURE_KNOWN Or JctObj(j).JctType = JunctionTypeEnum.TANK Or JctObj(j).JctType = JunctionTypeEnum.SPRAY) AndAlso Enumerable.Range(1, JctObj(j).NumberOfPipes).Any(Function(i) JctObj(j).SpecificJunctionType.K_In(i) > 0 Or JctObj(j).SpecificJunctionType.K_Out(i) > 0)) Or (JctObj(j).JctType = JunctionTypeEnum.FLOW_KNOWN AndAlso JctObj(j).JFlowKnown.LossValue > 0) Then
+                If IsJctClosed(j) Then Continue For
                 For Leg As Integer = 1 To JctObj(j).NumberOfPipes
                     NumNodes += 1
                     TeeLegNode(j, Leg) = NumNodes
@@ -881,7 +902,7 @@ Module SolveMod
                     ElemObj(NumElems) = j
                     ElemFrom(NumElems) = NumNodes
                     ElemTo(NumElems) = JctNodeIn(j)
-                    ElemArea(NumElems) = PipeObj(JctObj(j).PipeIndex(Leg)).Area(diaChangeEnum.diaSolver)
+                    ElemArea(NumElems) = PipeObj(JctObj(j).PipeIndex(Leg)).Area(diaChangeEnum.diaSolverReduced)
                 Next Leg
             End If
         Next j
@@ -895,8 +916,8 @@ Module SolveMod
                     Return False
                 End If
                 If .SpecialConditionSolver > 0 Then Continue For
-                If JctObj(.UpstreamJctIndex).SpecialConditionSolver > 0 And JctObj(.UpstreamJctIndex).NumberOfPipes <> 2 Then Continue For
-                If JctObj(.DownstreamJctIndex).SpecialConditionSolver > 0 And JctObj(.DownstreamJctIndex).NumberOfPipes <> 2 Then Continue For
+                If IsJctClosed(.UpstreamJctIndex) And JctObj(.UpstreamJctIndex).NumberOfPipes <> 2 Then Continue For
+                If IsJctClosed(.DownstreamJctIndex) And JctObj(.DownstreamJctIndex).NumberOfPipes <> 2 Then Continue For
                 NumElems += 1
                 e = NumElems
                 ElemKind(e) = 1
@@ -904,7 +925,8 @@ Module SolveMod
                 PipeElem(p) = e
                 ElemFrom(e) = PipeEndNode(p, .UpstreamJctIndex)
                 ElemTo(e) = PipeEndNode(p, .DownstreamJctIndex)
-                ElemArea(e) = .Area(diaChangeEnum.diaSolver)
+                'the area less its ID reduction (scaling)
+                ElemArea(e) = .Area(diaChangeEnum.diaSolverReduced)
                 ElemK(e) = PipeFittingsK(p)
             End With
         Next p
@@ -987,16 +1009,26 @@ Module SolveMod
     End Function
 
     ''' <summary>
+    ''' True when junction j is closed by its special condition: any but 2, which holds a check
+    ''' valve open, a relief valve failed open, a control valve fully open without control, a heat
+    ''' exchanger without its heat transfer and a pump or compressor off with the flow through it.
+    ''' </summary>
+    Private Function IsJctClosed(ByVal j As Integer) As Boolean
+        Return JctObj(j).SpecialConditionSolver > 0 And JctObj(j).SpecialConditionSolver <> 2
+    End Function
+
+    ''' <summary>
     ''' Loss factor K of a junction's loss element, referenced to the smaller connected pipe area
     ''' (JctLossArea). Valves, check valves and relief valves give K directly or through Cv or Kv
     ''' (K = 891 d^4 / Cv^2 with d in inches); screens, venturis, bends, general components,
     ''' orifices and relief valves their K referenced to their base area (JctBaseArea), or the K
     ''' of their discharge coefficient (K_Orifice_From_Cd); a spray and an exit orifice given by
-    ''' its Cd the K of its CdA, (A/CdA)^2; area changes
-    ''' and heat exchangers with a loss coefficient their solver loss value, a control valve its
-    ''' fully open K (FullyOpenK). The loss models the windows number 3 (resistance curve), the
-    ''' 3-K and equivalent length bends and the fire sprinkler K give no K but IsLaw True: their
-    ''' pressure drop is JunctionLossDP. Other junction types join their pipes without a loss.
+    ''' its Cd the K of its CdA, (A/CdA)^2; area changes their solver loss value referenced to
+    ''' their basis area, heat exchangers with a loss coefficient their solver loss value, a
+    ''' control valve its fully open K (FullyOpenK). The loss models the windows number 3
+    ''' (resistance curve), the 3-K and equivalent length bends and the fire sprinkler K give no K
+    ''' but IsLaw True: their pressure drop is JunctionLossDP. Other junction types join their
+    ''' pipes without a loss. The K is times the junction's design factor.
     ''' </summary>
     Private Function JunctionLossK(ByVal j As Integer, Optional ByRef IsLaw As Boolean = False) As Double
         Dim K As Double = 0
@@ -1021,6 +1053,7 @@ Module SolveMod
                             K = .JValve.LossValue(diaChangeEnum.diaSolver)
                             If .JValve.BaseAreaSqFt > 0 And A > 0 Then K = K * (A / .JValve.BaseAreaSqFt) ^ 2
                     End Select
+                    IsLaw = (.JValve.LossType = 3)
                 Case JunctionTypeEnum.CHECK_VALVE
                     Select Case .JCheckValve.LossType
                         Case 0 'Cv
@@ -1035,7 +1068,7 @@ Module SolveMod
                 Case JunctionTypeEnum.CONTROL_VALVE
                     K = .JControlValve.FullyOpenK(j, 0)
                 Case JunctionTypeEnum.AREA_CHANGE
-                    K = .JAreaChange.LossValue(diaChangeEnum.diaSolver)
+                    K = .JAreaChange.LossValue(diaChangeEnum.diaSolver) * (A / JctBaseArea(j, .JAreaChange.BaseAreaType, .JAreaChange.BaseAreaValue, .JAreaChange.BaseAreaUnits)) ^ 2
                 Case JunctionTypeEnum.HEAT_EXCH
                     If .JHeatExch.LossType = 1 Then K = .JHeatExch.LossValue(diaChangeEnum.diaSolver)
                     IsLaw = (.JHeatExch.LossType = 3)
@@ -1083,6 +1116,8 @@ Module SolveMod
                     If .JSpray.LossType = 0 And .JSpray.CdASolver > 0 Then K = (A / (.JSpray.CdASolver * If(.JSpray.SprayType = 1, .JSpray.SpargerHolesSolver, 1))) ^ 2
                     IsLaw = (.JSpray.LossType = 1 Or .JSpray.LossType = 3)
             End Select
+            'the junction's design factor
+            If .DesignFactor > 0 Then K = K * .DesignFactor
         End With
         If IsLaw Or K < 0 Then K = 0
         Return K
@@ -1092,7 +1127,7 @@ Module SolveMod
     Private Function JctLossArea(ByVal j As Integer) As Double
         Dim A As Double = 0
         For k As Integer = 1 To Math.Min(JctObj(j).NumberOfPipes, 2)
-            Dim Ak As Double = PipeObj(JctObj(j).PipeIndex(k)).Area(diaChangeEnum.diaSolver)
+            Dim Ak As Double = PipeObj(JctObj(j).PipeIndex(k)).Area(diaChangeEnum.diaSolverReduced)
             If A = 0 Or Ak < A Then A = Ak
         Next k
         Return A
@@ -1100,7 +1135,8 @@ Module SolveMod
 
     ''' <summary>
     ''' Area (ft2) a junction's loss value is referenced to, by its base area type: the upstream
-    ''' (0, 4) or downstream (1, 5) pipe, a user area (2) or diameter (3) in Units.
+    ''' (0, 4) or downstream (1, 5) pipe (4 and 5 less its ID reduction), a user area (2) or
+    ''' diameter (3) in Units.
     ''' </summary>
     Private Function JctBaseArea(ByVal j As Integer, ByVal BaseType As Integer, ByVal BaseValue As Single, ByVal Units As String) As Double
         Dim k As Integer = 1
@@ -1110,7 +1146,7 @@ Module SolveMod
             Case BaseAreaTypeEnum.baseareaDownstream, BaseAreaTypeEnum.baseareaDownstreamReduced
                 If JctObj(j).NumberOfPipes >= 2 Then k = 2
         End Select
-        Return PipeObj(JctObj(j).PipeIndex(k)).Area(diaChangeEnum.diaSolver)
+        Return PipeObj(JctObj(j).PipeIndex(k)).Area(If(BaseType >= BaseAreaTypeEnum.baseareaUpstreamReduced, diaChangeEnum.diaSolverReduced, diaChangeEnum.diaSolver))
     End Function
 
     ''' <summary>Area (ft2) of Value in Units, given as an area (AreaType 0) or a diameter (1).</summary>
@@ -1121,9 +1157,10 @@ Module SolveMod
     End Function
 
     ''' <summary>
-    ''' True when junction j discharges to a known pressure: a spray, an exit orifice (ExitType -1)
-    ''' and an exit or inline exit relief valve (ValveType 2, 3). PExit (psia) and TExit (deg. R, 0
-    ''' when none is given) are that pressure and the temperature of the gas coming back from it.
+    ''' True when junction j discharges to a known pressure: a spray, an exit orifice or exit
+    ''' valve (ExitType -1) and an exit or inline exit relief valve (ValveType 2, 3). PExit (psia)
+    ''' and TExit (deg. R, 0 when none is given) are that pressure and the temperature of the gas
+    ''' coming back from it.
     ''' </summary>
     Private Function ExitBoundary(ByVal j As Integer, ByRef PExit As Double, ByRef TExit As Double) As Boolean
         TExit = 0
@@ -1142,16 +1179,24 @@ Module SolveMod
                     If .JReliefValve.ValveType <> 2 And .JReliefValve.ValveType <> 3 Then Return False
                     PExit = .JReliefValve.BackPressureSolver
                     Return True
+                Case JunctionTypeEnum.VALVE
+                    If .JValve.ExitType <> -1 Or .NumberOfPipes <> 1 Then Return False
+                    PExit = ConvertPressure(.JValve.BackPressure, .JValve.BackPressureUnits, "psia", GetPAmbientAt(PressureAmbientLocationEnum.UseElevation, 0, 0, .JctElevation(1), 0))
+                    If UnitsExist(.JValve.BackTemperatureUnits) Then TExit = ConvertTemperature(.JValve.BackTemperature, .JValve.BackTemperatureUnits, "deg. R")
+                    Return True
             End Select
         End With
         Return False
     End Function
 
-    ''' <summary>Sum of the fitting and loss factors of a pipe (dimensionless K).</summary>
+    ''' <summary>
+    ''' Sum of the fitting and loss factors of a pipe (dimensionless K), times its design factor
+    ''' for losses.
+    ''' </summary>
     Private Function PipeFittingsK(ByVal p As Integer) As Double
         Try
             If PipeObj(p).AddLossObj IsNot Nothing AndAlso PipeObj(p).AddLossObj.NumAddLosses > 0 Then
-                Return PipeObj(p).AddLossObj.CalcTotalK(False, p)
+                Return PipeObj(p).AddLossObj.CalcTotalK(False, p) * If(PipeObj(p).DesignFactorLosses > 0, PipeObj(p).DesignFactorLosses, 1)
             End If
         Catch ex As Exception
             WriteLog(ex)
@@ -1188,7 +1233,7 @@ Module SolveMod
         Dim R As Double
         If ElemKind(e) = 1 Then
             With PipeObj(ElemObj(e))
-                R = 0.02 * .LengthTotalFeet / Math.Max(.IDFeet(diaChangeEnum.diaSolver), 0.000001) + ElemK(e)
+                R = 0.02 * .LengthTotalFeet / Math.Max(.IDFeet(diaChangeEnum.diaSolverReduced), 0.000001) + ElemK(e)
             End With
         Else
             R = ElemK(e)
@@ -1198,18 +1243,52 @@ Module SolveMod
     End Function
 
     ''' <summary>
-    ''' Darcy friction factor: 64/Re for laminar flow (Re below 2300), Colebrook-White for
-    ''' turbulent flow (Re above 4000), and a straight line between the two in the transition.
+    ''' Darcy friction factor: 64/Re for laminar flow (Re below ReLam, 2300 unless given),
+    ''' Colebrook-White for turbulent flow (Re above ReTurb, 4000 unless given), and a straight
+    ''' line between the two in the transition.
     ''' </summary>
-    Public Function FrictionFactor(ByVal Re As Double, ByVal RelRough As Double) As Double
+    Public Function FrictionFactor(ByVal Re As Double, ByVal RelRough As Double, Optional ByVal ReLam As Double = 2300, Optional ByVal ReTurb As Double = 4000) As Double
         Dim FLam, FTurb, X As Double
         If Re < 0.000001 Then Re = 0.000001
-        If Re <= 2300 Then Return 64 / Re
-        FTurb = Colebrook(Math.Max(Re, 4000), RelRough)
-        If Re >= 4000 Then Return FTurb
-        FLam = 64 / 2300
-        X = (Re - 2300) / (4000 - 2300)
+        If Re <= ReLam Then Return 64 / Re
+        FTurb = Colebrook(Math.Max(Re, ReTurb), RelRough)
+        If Re >= ReTurb Then Return FTurb
+        FLam = 64 / ReLam
+        X = (Re - ReLam) / (ReTurb - ReLam)
         Return FLam + X * (FTurb - FLam)
+    End Function
+
+    ''' <summary>
+    ''' Darcy friction factor of pipe p at the Reynolds number Re by the friction model of its
+    ''' window (RoughnessType): Colebrook on its roughness (none when hydraulically smooth) with
+    ''' the laminar and turbulent Reynolds numbers of the System Properties (FrictionFactor), the
+    ''' factor it gives (explicit), none (frictionless), or the factor 4 / F^2 of the transmission
+    ''' factor F of the Weymouth (11.18 d^(1/6), d in inches) or Panhandle A (7.2111 Re^0.07305)
+    ''' equation at an efficiency of 1. A helical tube's factor takes the coil's correction for
+    ''' the ratio r of the pipe's to the coil's diameter: (Re r^2)^(1/20) in turbulent flow (Ito,
+    ''' Re r^2 above 6), 1 + 0.033 (log10 De)^4 for De = Re r^0.5 in laminar flow (Mishra and
+    ''' Gupta). The factor is times the pipe's design factor.
+    ''' </summary>
+    Private Function PipeFrictionFactor(ByVal p As Integer, ByVal Re As Double) As Double
+        Dim F, D, R As Double
+        With PipeObj(p)
+            D = .IDFeet(diaChangeEnum.diaSolverReduced)
+            Select Case .RoughnessType
+                Case frictionModels.frictionSmooth : F = FrictionFactor(Re, 0, SystemData.ReTransLam, SystemData.ReTransTurb)
+                Case frictionModels.frictionExplicit : F = .Roughness
+                Case frictionModels.Frictionless : F = 0
+                Case frictionModels.frictionWeymouth : F = 4 / (11.18 * (D * 12) ^ (1 / 6)) ^ 2
+                Case frictionModels.frictionPanhandle : F = 4 / (7.2111 * Math.Max(Re, 1) ^ 0.07305) ^ 2
+                Case Else : F = FrictionFactor(Re, .eps(diaChangeEnum.diaSolver) / D, SystemData.ReTransLam, SystemData.ReTransTurb)
+            End Select
+            R = .Coil_D_Ratio
+            If .Geometry = PipeGeomEnum.pipeGeomHelical And R > 0 Then
+                If Re <= SystemData.ReTransLam And Re * Math.Sqrt(R) > 1 Then F = F * (1 + 0.033 * Math.Log10(Re * Math.Sqrt(R)) ^ 4)
+                If Re > SystemData.ReTransLam And Re * R * R > 6 Then F = F * (Re * R * R) ^ 0.05
+            End If
+            If .DesignFactor(diaChangeEnum.diaSolver) > 0 Then F = F * .DesignFactor(diaChangeEnum.diaSolver)
+        End With
+        Return F
     End Function
 
     ''' <summary>Colebrook-White: 1/sqrt(f) = -2 log10(e/D/3.7 + 2.51/(Re sqrt(f))), iterated.</summary>
@@ -1229,13 +1308,13 @@ Module SolveMod
     ''' Mass flow (lbm/sec, positive from ElemFrom to ElemTo) through element e for the end
     ''' pressures Pa and Pb (psia). A pipe passes the flow of the Solution Control's pipe law
     ''' (PipeFlow) from its upstream end, the end whose pressure is above the other's and the
-    ''' weight of the gas between them (Pa^2 - Pb^2 - 2 Pm rho g/gc dz, rho at the mean pressure
-    ''' Pm). A junction loss uses
+    ''' weight of the gas between them (Pa^2 - Pb^2 - 2 Pm rho (g/gc) dz, rho at the mean pressure
+    ''' Pm, g the System Properties' gravity). A junction loss uses
     ''' dP = K G^2 / (2 rho_up gc), or its pressure drop law (LawFlow); a pump gives its flow by
     ''' PumpFlow, a control valve by ControlValveFlow and a relief valve by ReliefValveFlow from
-    ''' the flow of its fully open loss (a steep line when it has none); a tee or wye leg is a
-    ''' steep line about its loss (ElemOffset). A junction loss passes at most the sonic flow of its
-    ''' CdA (ChokedJctFlow).
+    ''' the flow of its fully open loss (a steep line when it has none); a check valve passes no
+    ''' reverse flow; a tee or wye leg is a steep line about its loss (ElemOffset). A junction loss
+    ''' passes at most the sonic flow of its CdA (ChokedJctFlow).
     ''' </summary>
     Private Function ElementFlow(ByVal e As Integer, ByVal Pa As Double, ByVal Pb As Double, ByRef Ff As Double) As Double
         Dim PaF, PbF, PmF, S, Tup, Mdot, D, A, Dz, RhoUp As Double
@@ -1263,13 +1342,15 @@ Module SolveMod
                 RhoUp = FluidDensity(PbF / 144, Tup)
                 Mdot = -A * Math.Sqrt(2 * RhoUp * GC * (PbF - PaF) / ElemK(e))
             End If
+            'a check valve passes no flow against its direction unless its special condition holds it open
+            If Mdot < 0 AndAlso JctObj(ElemObj(e)).JctType = JunctionTypeEnum.CHECK_VALVE AndAlso JctObj(ElemObj(e)).SpecialConditionSolver <> 2 Then Mdot = 0
             If ElemKind(e) = 4 Then Mdot = ControlValveFlow(e, Pa, Pb, Mdot)
             If ElemKind(e) = 5 Then Mdot = ReliefValveFlow(e, Pa, Pb, Mdot)
             Return ChokedJctFlow(e, Pa, Pb, Mdot)
         End If
 
         With PipeObj(ElemObj(e))
-            D = .IDFeet(diaChangeEnum.diaSolver)
+            D = .IDFeet(diaChangeEnum.diaSolverReduced)
             Dz = .PipeElevationFeet(2) - .PipeElevationFeet(1)
         End With
         If D <= 0 Then Return 0
@@ -1291,15 +1372,17 @@ Module SolveMod
 
     ''' <summary>
     ''' Mass flow (lbm/sec, positive from ElemFrom to ElemTo) through the junction loss of element
-    ''' e whose pressure drop is a law of the flow (JunctionLossDP, rising with the flow): the flow
-    ''' at which it equals the pressure difference, by bisection, at the upstream density.
+    ''' e whose pressure drop is a law of the flow (JunctionLossDP, rising with the flow, times the
+    ''' junction's design factor): the flow at which it equals the pressure difference, by
+    ''' bisection, at the upstream density.
     ''' </summary>
     Private Function LawFlow(ByVal e As Integer, ByVal Pa As Double, ByVal Pb As Double) As Double
         Dim Up As Integer = If(Pa >= Pb, ElemFrom(e), ElemTo(e))
         Dim Rho As Double = FluidDensity(Math.Max(Math.Max(Pa, Pb), 0.0001), NodeT(Up))
+        Dim DF As Double = If(JctObj(ElemObj(e)).DesignFactor > 0, JctObj(ElemObj(e)).DesignFactor, 1)
 
         If Pa = Pb Then Return 0
-        Return Math.Sign(Pa - Pb) * FlowAtDrop(Function(M) JunctionLossDP(ElemObj(e), ElemArea(e), M, Rho, NodeT(Up)), Math.Abs(Pa - Pb))
+        Return Math.Sign(Pa - Pb) * FlowAtDrop(Function(M) DF * JunctionLossDP(ElemObj(e), ElemArea(e), M, Rho, NodeT(Up)), Math.Abs(Pa - Pb))
     End Function
 
     ''' <summary>
@@ -1414,7 +1497,7 @@ Module SolveMod
     ''' toward the junction for a leg flowing in and away from it for a leg flowing out. A branch,
     ''' assigned pressure, tank or spray with a K (its grid's K_Out for flow out of a pipe, K_In for
     ''' flow into it) gives each of its pipes' legs the drop K of that pipe's own dynamic pressure
-    ''' at the junction's density.
+    ''' at the junction's density, and an assigned flow its loss factor's drop the same way.
     ''' </summary>
     Private Sub UpdateTeeLosses()
         Dim j, k, c, o, p As Integer
@@ -1429,7 +1512,7 @@ Module SolveMod
                     p = JctObj(j).PipeIndex(k)
                     M(1) = 0
                     If PipeElem(p) > 0 Then M(1) = If(PipeObj(p).DownstreamJctIndex = j, 1, -1) * ElemMdot(PipeElem(p))
-                    ElemOffset(TeeLegElem(j, k)) = Math.Sign(M(1)) * If(M(1) > 0, JctObj(j).SpecificJunctionType.K_Out(k), JctObj(j).SpecificJunctionType.K_In(k)) * M(1) * M(1) / (2 * Rho * ElemArea(TeeLegElem(j, k)) ^ 2 * GC) / 144
+                    ElemOffset(TeeLegElem(j, k)) = Math.Sign(M(1)) * If(JctObj(j).JctType = JunctionTypeEnum.FLOW_KNOWN, JctObj(j).JFlowKnown.LossValue, If(M(1) > 0, JctObj(j).SpecificJunctionType.K_Out(k), JctObj(j).SpecificJunctionType.K_In(k))) * M(1) * M(1) / (2 * Rho * ElemArea(TeeLegElem(j, k)) ^ 2 * GC) / 144
                 Next k
                 Continue For
             End If
@@ -1453,6 +1536,32 @@ Module SolveMod
             Next k
         Next j
     End Sub
+
+    ''' <summary>
+    ''' The stagnation pressure and temperature of each assigned pressure junction whose pressure
+    ''' and temperature are static (Stagnation not 0): those whose static state at the end of its
+    ''' pipe, at that pipe's last flow (StaticState), is its pressure and temperature. Returns the
+    ''' largest relative change of those stagnation pressures.
+    ''' </summary>
+    Private Function UpdateStaticPressures() As Double
+        Dim j, k, p, n As Integer
+        Dim PStatic, TStatic, Rho, V, Mach, Sonic, PNew, Change As Double
+
+        For j = 1 To MaxJctIndex
+            If JctObj(j) Is Nothing OrElse JctObj(j).JctType <> JunctionTypeEnum.PRESSURE_KNOWN OrElse JctObj(j).JPresKnown.Stagnation = 0 Then Continue For
+            n = JctNodeIn(j)
+            For k = 1 To JctObj(j).NumberOfPipes
+                p = JctObj(j).PipeIndex(k)
+                If PipeElem(p) = 0 Then Continue For
+                Call StaticState(ElemMdot(PipeElem(p)), PipeObj(p).Area(diaChangeEnum.diaSolverReduced), NodeP(n), NodeT(n), PStatic, TStatic, Rho, V, Mach, Sonic)
+                PNew = JctObj(j).JPresKnown.PressureSolver * NodeP(n) / PStatic
+                Change = Math.Max(Change, Math.Abs(PNew - NodeP(n)) / PNew)
+                NodeP(n) = PNew
+                NodeT(n) = JctObj(j).JPresKnown.TemperatureSolver * NodeT(n) / TStatic
+            Next k
+        Next j
+        Return Change
+    End Function
 
     ''' <summary>
     ''' Loss factor of leg k of tee or wye j, referenced to the velocity of its common leg c, for
@@ -1531,7 +1640,7 @@ Module SolveMod
                 If .Stagnation <> 0 And .ValveType <> 3 Then
                     For k = 1 To 2
                         p = JctObj(j).PipeIndex(k)
-                        If PipeEndNode(p, j) = n And PipeElem(p) > 0 Then Call StaticState(ElemMdot(PipeElem(p)), PipeObj(p).Area(diaChangeEnum.diaSolver), NodeP(n), NodeT(n), PStatic, TStatic, Rho, V, Mach, Sonic)
+                        If PipeEndNode(p, j) = n And PipeElem(p) > 0 Then Call StaticState(ElemMdot(PipeElem(p)), PipeObj(p).Area(diaChangeEnum.diaSolverReduced), NodeP(n), NodeT(n), PStatic, TStatic, Rho, V, Mach, Sonic)
                     Next k
                     If PStatic > 0 Then PSet = PSet * NodeP(n) / PStatic
                 End If
@@ -1572,13 +1681,17 @@ Module SolveMod
     ''' (variable speed, ControlType 1 volumetric flow, 2 mass flow, 4 discharge pressure, 6
     ''' suction pressure) holds its set flow, or its pressure by a steep line; with ControlIfExceeded
     ''' 1 it controls only when the set point is exceeded at the entered speed and 2 only when that
-    ''' falls below it (else it runs at the entered speed).
+    ''' falls below it (else it runs at the entered speed). A station with a check valve at its
+    ''' discharge (IntegralCheckValve) passes no reverse flow.
     ''' </summary>
-    Private Function PumpFlow(ByVal j As Integer, ByVal Pa As Double, ByVal Pb As Double) As Double
+    Private Function PumpFlow(ByVal j As Integer, ByVal Pa As Double, ByVal Pb As Double, Optional ByVal Checked As Boolean = True) As Double
         Dim Pump As CJctPump = JctObj(j).JPump
         Dim DP As Double = Pb - Pa
         Dim Rho As Double = JctInletDensity(j, Pa)
         Dim MSet, MCurve As Double
+
+        'a check valve at the discharge lets no flow back through the station
+        If Checked And Pump.IntegralCheckValve Then Return Math.Max(PumpFlow(j, Pa, Pb, False), 0)
 
         Select Case Pump.PumpType
             Case 1 : Return Pump.NumberParallelPumps * Pump.CompressorDesignFlowVol(diaChangeEnum.diaSolver) * CSng(Rho)
@@ -1631,7 +1744,7 @@ Module SolveMod
         For k = 1 To JctObj(j).NumberOfPipes
             p = JctObj(j).PipeIndex(k)
             If PipeEndNode(p, j) = n And PipeElem(p) > 0 Then
-                Call StaticState(ElemMdot(PipeElem(p)), PipeObj(p).Area(diaChangeEnum.diaSolver), NodeP(n), NodeT(n), PStatic, TStatic, Rho, V, Mach, Sonic)
+                Call StaticState(ElemMdot(PipeElem(p)), PipeObj(p).Area(diaChangeEnum.diaSolverReduced), NodeP(n), NodeT(n), PStatic, TStatic, Rho, V, Mach, Sonic)
                 Return NodeP(n) - PStatic
             End If
         Next k
@@ -1685,6 +1798,8 @@ Module SolveMod
     ''' fixed relaxation the pressure step is relaxed by the pressure relaxation and the flows move
     ''' by the flow relaxation of their change; the pressures and temperatures stay within the
     ''' limits given. The march methods, asked to, start from the Lumped Adiabatic solution.
+    ''' An assigned pressure given as static takes the stagnation pressure of its pipe's last flow
+    ''' in each iteration (UpdateStaticPressures), its change counted as a pressure change.
     ''' </summary>
     Private Sub SolveNetwork(ByVal ShowProgress As Boolean)
         Dim NumEqn, i, n, e, Iter, MaxIter As Integer
@@ -1699,6 +1814,7 @@ Module SolveMod
         Dim AbsTolP, AbsTolF, AbsTolH, RelTolT, FlowRelax, MaxAbsDP, MaxAbsRes, MaxAbsDT, MaxRelDT As Double
         Dim FlowVol As Boolean
         Dim TBefore() As Double
+        Dim StaticChange As Double
 
         If SolutionData.UseLumpedMethodToInitialize And PipeMethod <= 5 Then
             i = PipeMethod
@@ -1744,8 +1860,9 @@ Module SolveMod
         For Iter = 1 To MaxIter
             SolverIterations = Iter
 
-            'element flows at the current pressures, the tee and wye losses from the last flows
+            'element flows at the current pressures, the tee and wye losses and the static assigned pressures from the last flows
             Call UpdateTeeLosses()
+            StaticChange = UpdateStaticPressures()
             For e = 1 To NumElems
                 ElemMdot(e) += FlowRelax * (ElementFlow(e, NodeP(ElemFrom(e)), NodeP(ElemTo(e)), ElemFf(e)) - ElemMdot(e))
             Next e
@@ -1863,6 +1980,7 @@ Module SolveMod
                 Next n
             End If
 
+            MaxRelDP = Math.Max(MaxRelDP, StaticChange)
             SolverMaxRelPressureChange = MaxRelDP
             SolverMaxRelFlowImbalance = MaxRelRes
             Call AddHistory("P", Iter, MaxRelDP, MaxRelDPNode)
@@ -2011,9 +2129,11 @@ Module SolveMod
     ''' its pipe), or for the types that exchange heat with a second stream TIn raised by
     ''' eff Cmin (T2 - TIn) / (mdot cp), eff its effectiveness (HexEffectiveness) for
     ''' NTU = U A / Cmin, C = mdot cp of each stream and T2 the second stream's inlet temperature.
+    ''' With no heat transfer (special condition 2) the gas leaves at TIn.
     ''' </summary>
     Private Function HeatExchangerOutletT(ByVal j As Integer, ByVal TIn As Double, ByVal Mdot As Double, ByVal n As Integer) As Double
         Dim CSys, CSec, CMin, PStatic, TStatic, Rho, V, Mach, Sonic As Double
+        If JctObj(j).SpecialConditionSolver = 2 Then Return TIn
         With JctObj(j).JHeatExch
             Select Case .HexType
                 Case HexEnum.HexHeatInConstant : Return TIn + .HeatRateSolver / (Mdot * GasCp())
@@ -2028,7 +2148,7 @@ Module SolveMod
                         Dim p As Integer = JctObj(j).PipeIndex(k)
                         Dim e As Integer = If(p > 0, PipeElem(p), 0)
                         If e > 0 AndAlso ((ElemFrom(e) = n And ElemMdot(e) > 0) Or (ElemTo(e) = n And ElemMdot(e) < 0)) Then
-                            Call StaticState(ElemMdot(e), PipeObj(p).Area(diaChangeEnum.diaSolver), NodeP(n), NodeT(n), PStatic, TStatic, Rho, V, Mach, Sonic)
+                            Call StaticState(ElemMdot(e), PipeObj(p).Area(diaChangeEnum.diaSolverReduced), NodeP(n), NodeT(n), PStatic, TStatic, Rho, V, Mach, Sonic)
                         End If
                     Next k
                     Return .DischargeTemperatureSolver + V * V / (2 * GasCp() * GC * FT_LBF_PER_BTU)
@@ -2162,7 +2282,7 @@ Module SolveMod
                     .TStag1 = NodeT(Node1)
                 End If
                 .TStag2 = .TStag1
-                Dim A As Double = PipeObj(p).Area(diaChangeEnum.diaSolver)
+                Dim A As Double = PipeObj(p).Area(diaChangeEnum.diaSolverReduced)
                 Call StaticState(.Mdot, A, .PStag1, .TStag1, .PStatic1, .TStatic1, .Rho1, .Vel1, .Mach1, .Sonic1)
                 Call StaticState(.Mdot, A, .PStag2, .TStag2, .PStatic2, .TStatic2, .Rho2, .Vel2, .Mach2, .Sonic2)
                 'with flow, the pipe's solution from its inlet end (PipeState): the static states of its
@@ -2194,7 +2314,7 @@ Module SolveMod
                     End If
                 End If
                 .Mu = GasViscosity(.TStag1, (.PStag1 + .PStag2) / 2)
-                Dim D As Double = PipeObj(p).IDFeet(diaChangeEnum.diaSolver)
+                Dim D As Double = PipeObj(p).IDFeet(diaChangeEnum.diaSolverReduced)
                 If A > 0 And .Mu > 0 Then .Re = Math.Abs(.Mdot) * D / (A * .Mu)
                 If .Mdot = 0 Then .Ff = 0
                 'split of the stagnation pressure drop

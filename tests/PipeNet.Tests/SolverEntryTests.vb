@@ -1,0 +1,463 @@
+' The steady solver takes the pipe, junction and System Properties entries each set in its own
+' window, run from Analysis, Run. Hand calculations as in SolverTests: isothermal air (R = 53.353
+' ft-lbf/lbm-R, 68 deg. F = 527.67 R, mu = 1.2185E-5 lbm/ft-s, A = 0.0078540 ft2 for 0.1 ft) by
+'   P1^2 - P2^2 - 2 Pm^2 (g/gc) dz/(Z R T) = (mdot/A)^2 Z R T / gc (f L/D + K + 2 ln(P1/P2)),
+' f by Colebrook (smooth) at Re = mdot D/(A mu), a junction loss dP = K (mdot/A)^2 / (2 rho1 gc) at
+' the density of its inlet; pipes in series solved together (bisection on the junction pressure).
+' The model of SolverTests.BuildJunctionModel: 20 psia (J1), pipe 1, J2, pipe 2, 14.7 psia (J3),
+' 50 ft of 0.1 ft pipe each. After System Properties' OK the fluid is the internal database's air
+' (molecular weight 28.97, R = 53.343, Redlich-Kwong on Tc 132.5 K and Pc 3.77 MPa, viscosity
+' 1.80419E-6 + 6.60983E-8 T - 3.86904E-11 T^2 + 1.2407E-14 T^3 Pa-s, T in K: 1.2209E-5 lbm/ft-s).
+Public Class SolverEntryTests
+    Implements IDisposable
+
+    Public Sub New()
+        OpenMainWindow()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        CloseMainWindow()
+    End Sub
+
+    ' Opens the property window of pipe p from the workspace; Act fills it and presses OK, with
+    ' the additional loss LossK typed in its Fittings & Losses window when Act opens that.
+    Private Shared Sub SetPipeInWindow(ByVal p As Integer, ByVal Act As Action(Of PipeForm), Optional ByVal LossK As String = "")
+        Dialogs.Answer(Of PipeForm)(Act)
+        If LossK <> "" Then Dialogs.Answer(Of AddLossPipeForm)(Sub(f)
+                                                                   f.TXT_AdditionalLoss.Text = LossK
+                                                                   f.BTN_OK.PerformClick()
+                                                               End Sub)
+        FORMWorkspace.WorkspacePipeIndex = p
+        OpenSpecWindow()
+        Assert.Empty(Dialogs.Messages)
+    End Sub
+
+    ' Analysis, System Properties: Act fills the window and presses OK, and the junctions take
+    ' the window's air (Yes).
+    Private Shared Sub SetSystemProperties(ByVal Act As Action(Of SystemPropertiesForm_Arrow))
+        Dialogs.Answer(Of SystemPropertiesForm_Arrow)(Act)
+        Dialogs.AnswerMessage(DialogResult.Yes)
+        FORMMDI.MNU_AnalysisFluid()
+    End Sub
+
+    ' Opens the property window of junction j from the workspace; Act fills it and opens its curve
+    ' window, where the rise or loss column's parameter and units rows are set to Rows (when
+    ' given, their lists closed on those items), the Points (flow, rise or loss) are typed and
+    ' fitted, and OK is pressed.
+    Private Shared Sub SetCurveInWindow(Of T As Form)(ByVal j As Integer, ByVal Act As Action(Of T), ByVal Points As String()(), Optional ByVal Rows As String() = Nothing)
+        Dialogs.Answer(Of T)(Act)
+        Dialogs.Answer(Of CurveFitConfigurationForm)(
+            Sub(f)
+                PipeFormsTests.ShowTabOf(f.GRD_Data, f.TAB_Data)
+                For Row As Integer = 1 To If(Rows Is Nothing, 0, 2)
+                    f.GRD_Data.StartEditing(Row, 2)
+                    Dim Combo As ComboBox = CType(f.GRD_Data.Editor, ComboBox)
+                    Combo.SelectedIndex = Combo.FindStringExact(Rows(Row - 1))
+                    GetType(ComboBox).GetMethod("OnDropDownClosed", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Combo, {EventArgs.Empty})
+                Next
+                ' Rows 1 and 2 hold the labels and units.
+                For i As Integer = 0 To Points.Length - 1
+                    For Col As Integer = 1 To 2
+                        f.GRD_Data.StartEditing(3 + i, Col)
+                        f.GRD_Data.EditText = Points(i)(Col - 1)
+                        f.GRD_Data.FinishEditing(True)
+                    Next
+                Next
+                f.BTN_PerformCurveFit.PerformClick()
+                f.BTN_OK.PerformClick()
+            End Sub)
+        FORMWorkspace.WorkspaceJctIndex = j
+        OpenSpecWindow()
+        Assert.Empty(Dialogs.Messages)
+    End Sub
+
+    ' Pipe 1 of the BuildJunctionModel model (a branch J2) with an additional loss K 3 and each
+    ' friction model in turn, pipe 2 smooth. Hand (K 3 + f 50/0.1 on pipe 1):
+    '   explicit f 0.02: 0.109650 lbm/s (J2 17.0425 psia);
+    '   frictionless (f 0): 0.150866 (J2 18.7421);
+    '   Weymouth, f = 4 / (11.18 d^(1/6))^2 for d = 1.2 in = 0.030115: 0.098675 (J2 16.6518);
+    '   Panhandle A, f = 4 / (7.2111 Re^0.07305)^2: Re 123790, f 0.013868: 0.118464 (J2 17.3761).
+    <Fact>
+    Public Sub PipeFrictionModelsTakeTheirFrictionFactors()
+        For Each Model As Double() In {New Double() {frictionModels.frictionExplicit, 0.10965}, New Double() {frictionModels.Frictionless, 0.150866}, New Double() {frictionModels.frictionWeymouth, 0.098675}, New Double() {frictionModels.frictionPanhandle, 0.118464}}
+            If MaxJctIndex > 0 Then
+                ModelSavedFlag = True
+                FORMMDI.MNU_FileNew()
+            End If
+            SolverTests.BuildJunctionModel(JunctionTypeEnum.BRANCH, 1)
+            SetPipeInWindow(1, Sub(f)
+                                   f.CMB_FrictionType.SelectedIndex = f.CMB_FrictionType.AFTListGetIndex(CInt(Model(0)))
+                                   If Model(0) = frictionModels.frictionExplicit Then f.TXT_Friction.Text = "0.02"
+                                   PipeFormsTests.ShowTabOf(f.BTN_Losses, f.TAB_Specs)
+                                   f.BTN_Losses.PerformClick()
+                                   f.BTN_OK.PerformClick()
+                               End Sub, "3")
+
+            FORMMDI.MNU_AnalysisRun()
+
+            Assert.True(SolverConverged, SolverMessage)
+            Assert.InRange(PipeResults(1).Mdot, Model(1) * 0.999, Model(1) * 1.001)
+        Next
+    End Sub
+
+    ' Pipe 1 with friction design factor 1.5 and an additional loss K 2 with design factor for
+    ' losses 1.25, the general component J2 K 4 with junction design factor 1.5. Hand: pipe 1 takes
+    ' 1.5 f (f 0.01812 at Re 96570) and K 2.5, the component K 6: mdot = 0.092418 lbm/s, J2 17.4467
+    ' -> 16.4420 psia (all factors 1: 0.10575).
+    <Fact>
+    Public Sub DesignFactorsMultiplyFrictionFittingsAndJunctionLoss()
+        Dim j As Integer = SolverTests.BuildJunctionModel(JunctionTypeEnum.GENCOMP, 1)
+        SetPipeInWindow(1, Sub(f)
+                               f.TXT_DesignFactorPipe.Text = "1.5"
+                               f.TXT_DesignFactorPipeLosses.Text = "1.25"
+                               PipeFormsTests.ShowTabOf(f.BTN_Losses, f.TAB_Specs)
+                               f.BTN_Losses.PerformClick()
+                               f.BTN_OK.PerformClick()
+                           End Sub, "2")
+        SolverTests.SetInWindow(Of GeneralComponentForm)(j, Sub(f)
+                                                                f.OPT_Loss_KConstant.Checked = True
+                                                                f.TXT_Loss.Text = "4"
+                                                                f.TXT_DesignFactorJct.Text = "1.5"
+                                                                f.BTN_OK.PerformClick()
+                                                            End Sub)
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(PipeResults(1).Mdot, 0.092418 * 0.999, 0.092418 * 1.001)
+        Assert.InRange(JctResults(j).PStagIn - JctResults(j).PStagOut, 1.0047 - 0.001, 1.0047 + 0.001)
+    End Sub
+
+    ' One pipe, 100 ft of 0.1 ft, 20 to 14.7 psia, its ID reduced by 25 % (scaling): solved at
+    ' 0.075 ft (A = 0.0044179 ft2). Hand: Re 80070, f 0.01885, mdot = 0.057472 lbm/s (0.123277 at
+    ' 0.1 ft).
+    <Fact>
+    Public Sub PipeIDReductionNarrowsTheSolvedPipe()
+        BuildTwoPressureModel(20, 68, 100, 0.1)
+        SetPipeInWindow(1, Sub(f)
+                               f.CHK_Scaling.Checked = True
+                               f.TXT_ScalingFactor.Text = "25"
+                               f.BTN_OK.PerformClick()
+                           End Sub)
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(PipeResults(1).Mdot, 0.057472 * 0.999, 0.057472 * 1.001)
+    End Sub
+
+    ' Area change J2 from pipe 1 (0.1 ft) to pipe 2 of 0.07 ft (A = 0.0038485 ft2), a user K 0.6
+    ' on its basis area, the upstream pipe's: on the small pipe K = 0.6 (0.07/0.1)^4 = 0.14406.
+    ' Hand: mdot = 0.063401 lbm/s, J2 19.3082 -> 19.2655 psia (0.6 taken on the small pipe: 0.062455).
+    <Fact>
+    Public Sub AreaChangeKIsTakenOnItsBasisArea()
+        Dim j As Integer = SolverTests.BuildJunctionModel(JunctionTypeEnum.AREA_CHANGE, 1)
+        PipeObj(2).ID = 0.07
+        PipeObj(2).IsPipeDefined(True)
+        SolverTests.SetInWindow(Of AreaChangeForm)(j, Sub(f)
+                                                          f.OPT_Type_User.Checked = True
+                                                          f.CMB_BaseAreaType.SelectedIndex = f.CMB_BaseAreaType.AFTListGetIndex(BaseAreaTypeEnum.baseareaUpstream)
+                                                          f.TXT_Loss.Text = "0.6"
+                                                          f.BTN_OK.PerformClick()
+                                                      End Sub)
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(PipeResults(1).Mdot, 0.063401 * 0.999, 0.063401 * 1.001)
+        Assert.InRange(JctResults(j).K, 0.14406 - 0.0001, 0.14406 + 0.0001)
+    End Sub
+
+    ' J1's 20 psia and 68 deg. F given as static, one pipe of 50 ft to 14.7 psia: the pipe starts
+    ' at P0 = P (1 + 0.2 M^2)^3.5, T0 = T (1 + 0.2 M^2) for its inlet Mach number M = V / (1.4 R T
+    ' gc)^0.5. Hand: mdot = 0.188362 lbm/s, V 234.4 ft/s, M 0.2082, P0 20.6134 psia, T0 532.24 R
+    ' (as stagnation pressure 0.177292).
+    <Fact>
+    Public Sub StaticAssignedPressureIsTheStaticPressureAtItsPipe()
+        BuildTwoPressureModel(20, 68, 50, 0.1)
+        Dim j As Integer = JctIndexFromTag(1)
+        SolverTests.SetInWindow(Of PressureJctForm)(j, Sub(f)
+                                                           f.OPT_Stagnation_Static.Checked = True
+                                                           f.BTN_OK.PerformClick()
+                                                       End Sub)
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(PipeResults(1).Mdot, 0.188362 * 0.999, 0.188362 * 1.001)
+        Assert.InRange(JctResults(j).PStagIn, 20.6134 - 0.001, 20.6134 + 0.001)
+    End Sub
+
+    ' Valve J2 on one pipe, K 4, an exit valve to 14.7 psia: pipe 1 and the valve's loss at its
+    ' inlet density. Hand: mdot = 0.147224 lbm/s (Re 153840, f 0.01647), valve inlet 16.4975 psia,
+    ' rho1 0.08438 lbm/ft3, drop 1.7975 psid.
+    <Fact>
+    Public Sub ExitValveDischargesToItsExitPressure()
+        Dim j As Integer = SolverTests.BuildJunctionModel(JunctionTypeEnum.VALVE, 0)
+        SolverTests.SetInWindow(Of ValveForm)(j, Sub(f)
+                                                     f.OPT_Loss_KConstant.Checked = True
+                                                     f.TXT_Loss.Text = "4"
+                                                     f.CHK_ExitValve.Checked = True
+                                                     f.TXT_BackPressure.Text = "14.7"
+                                                     f.CMB_BackPressureUnits.Text = "psia"
+                                                     f.BTN_OK.PerformClick()
+                                                 End Sub)
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(PipeResults(1).Mdot, 0.147224 * 0.999, 0.147224 * 1.001)
+        Assert.InRange(JctResults(j).PStagIn, 16.4975 - 0.002, 16.4975 + 0.002)
+    End Sub
+
+    ' Check valve J2, K 5, with the pressures reversed (J1 14.7, J3 20 psia): it closes, no flow.
+    <Fact>
+    Public Sub CheckValveClosesAgainstItsDirection()
+        Dim j As Integer = SolverTests.BuildJunctionModel(JunctionTypeEnum.CHECK_VALVE, 1)
+        JctObj(JctIndexFromTag(1)).JPresKnown.Pressure = 14.7
+        JctObj(JctIndexFromTag(3)).JPresKnown.Pressure = 20
+        SolverTests.SetInWindow(Of CheckValveForm)(j, Sub(f)
+                                                          f.OPT_Loss_KConstant.Checked = True
+                                                          f.TXT_Loss.Text = "5"
+                                                          f.BTN_OK.PerformClick()
+                                                      End Sub)
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(PipeResults(2).Mdot, -0.000001, 0.000001)
+        Assert.InRange(JctResults(j).PStagOut, 19.999, 20.001)
+    End Sub
+
+    ' Special conditions stored as 2, each junction K 5: a check valve held open, a relief valve
+    ' (set at 30 psia) failed open, a pressure reducing valve (10 psia) fully open without
+    ' control, a heat exchanger (3 Btu/s in) without heat transfer. Each passes the flow of its
+    ' K 5, the screen's of SolverTests: 0.10843 lbm/s; the heat exchanger's outlet stays at the
+    ' inlet temperature.
+    <Fact>
+    Public Sub SpecialConditionsOpenLeaveTheLossOnly()
+        For Each JType As JunctionTypeEnum In {JunctionTypeEnum.CHECK_VALVE, JunctionTypeEnum.RELIEF_VALVE, JunctionTypeEnum.CONTROL_VALVE, JunctionTypeEnum.HEAT_EXCH}
+            If MaxJctIndex > 0 Then
+                ModelSavedFlag = True
+                FORMMDI.MNU_FileNew()
+            End If
+            Dim j As Integer = SolverTests.BuildJunctionModel(JType, 1)
+            Select Case JType
+                Case JunctionTypeEnum.CHECK_VALVE
+                    SolverTests.SetInWindow(Of CheckValveForm)(j, Sub(f)
+                                                                      f.OPT_Loss_KConstant.Checked = True
+                                                                      f.TXT_Loss.Text = "5"
+                                                                      f.OPT_SpecialCondition_Open.Checked = True
+                                                                      f.BTN_OK.PerformClick()
+                                                                  End Sub)
+                Case JunctionTypeEnum.RELIEF_VALVE
+                    SolverTests.SetInWindow(Of ReliefValveForm)(j, Sub(f)
+                                                                       f.OPT_ValveType_Internal.Checked = True
+                                                                       f.OPT_Loss_KConstant.Checked = True
+                                                                       f.TXT_Loss.Text = "5"
+                                                                       f.TXT_Pressure.Text = "30"
+                                                                       Change_ComboBox_ListIndex(f.CMB_PressureUnits, "psia", False, False, False)
+                                                                       f.OPT_SpecialCondition_FailedOpen.Checked = True
+                                                                       f.BTN_OK.PerformClick()
+                                                                   End Sub)
+                Case JunctionTypeEnum.CONTROL_VALVE
+                    SolverTests.SetInWindow(Of ControlValveForm)(j, Sub(f)
+                                                                        f.OPT_ValveType_PRV.Checked = True
+                                                                        f.TXT_Control.Text = "10"
+                                                                        Change_ComboBox_ListIndex(f.CMB_ControlUnits, "psia", False, False, False)
+                                                                        f.OPT_Loss_K.Checked = True
+                                                                        f.TXT_Loss.Text = "5"
+                                                                        f.OPT_SpecialCondition_NoControl.Checked = True
+                                                                        f.BTN_OK.PerformClick()
+                                                                    End Sub)
+                Case JunctionTypeEnum.HEAT_EXCH
+                    SolverTests.SetInWindow(Of HexForm)(j, Sub(f)
+                                                               f.OPT_Loss_KConstant.Checked = True
+                                                               f.TXT_Loss.Text = "5"
+                                                               f.TXT_Thermal_HeatFlowIn.Text = "3"
+                                                               f.CMB_ThermalUnits_HeatFlowIn.Text = "Btu/s"
+                                                               f.OPT_SpecialCondition_NoHeatTransfer.Checked = True
+                                                               f.BTN_OK.PerformClick()
+                                                           End Sub)
+            End Select
+
+            FORMMDI.MNU_AnalysisRun()
+
+            Assert.True(SolverConverged, SolverMessage)
+            Assert.InRange(PipeResults(2).Mdot, 0.10843 * 0.999, 0.10843 * 1.001)
+            Assert.InRange(JctResults(j).TStagOut, 527.6, 527.7)
+        Next
+    End Sub
+
+    ' Assigned flow J2 at the end of pipe 1, 0.1 lbm/s out, loss factor 5: its pressure is the
+    ' pipe end's less 5 (mdot/A)^2 / (2 rho gc) at its density. Hand: pipe end 18.3813 psia (Re
+    ' 104490, f 0.01783), J2 17.3984 psia (rho 0.08899 lbm/ft3, dynamic pressure 0.1966 psid).
+    <Fact>
+    Public Sub AssignedFlowLossFactorTakesItsDrop()
+        Dim j As Integer = SolverTests.BuildJunctionModel(JunctionTypeEnum.FLOW_KNOWN, 0)
+        SolverTests.SetInWindow(Of FlowJctForm)(j, Sub(f)
+                                                       f.OPT_Location_Outflow.Checked = True
+                                                       f.TXT_Flow.Text = "0.1"
+                                                       Change_ComboBox_ListIndex(f.CMB_FlowUnits, "lbm/sec", False, False, False)
+                                                       f.TXT_Loss.Text = "5"
+                                                       f.CMB_Fluid.SelectedIndex = 0
+                                                       f.BTN_OK.PerformClick()
+                                                   End Sub)
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(PipeResults(1).PStag2, 18.3813 - 0.001, 18.3813 + 0.001)
+        Assert.InRange(JctResults(j).PStagIn, 17.3984 - 0.001, 17.3984 + 0.001)
+    End Sub
+
+    ' Valve J2 with a resistance curve dP = 40 mdot^2 (psid, lbm/sec), fitted in its curve window
+    ' to the points (0, 0), (0.1, 0.4), (0.2, 1.6). Hand: mdot = 0.116266 lbm/s (Re 121490, f
+    ' 0.01728), J2 17.8320 -> 17.2913 psia, drop 0.5407 psid.
+    <Fact>
+    Public Sub ValveResistanceCurveTakesItsDrop()
+        Dim j As Integer = SolverTests.BuildJunctionModel(JunctionTypeEnum.VALVE, 1)
+        SetCurveInWindow(Of ValveForm)(j, Sub(f)
+                                              f.OPT_Loss_ResistanceCurve.Checked = True
+                                              f.BTN_Constants.PerformClick()
+                                              f.BTN_OK.PerformClick()
+                                          End Sub, {New String() {"0", "0"}, New String() {"0.1", "0.4"}, New String() {"0.2", "1.6"}})
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(PipeResults(1).Mdot, 0.116266 * 0.999, 0.116266 * 1.001)
+        Assert.InRange(JctResults(j).PStagIn - JctResults(j).PStagOut, 0.5407 - 0.001, 0.5407 + 0.001)
+    End Sub
+
+    ' Compressor J2 of a fixed 4 psid rise with a check valve at its discharge, 20 psia before it
+    ' and 25 psia after: 24 psia cannot reach 25, and the check valve lets nothing back: no flow.
+    <Fact>
+    Public Sub CompressorCheckValveStopsReverseFlow()
+        Dim j As Integer = SolverTests.BuildJunctionModel(JunctionTypeEnum.PUMP, 1)
+        JctObj(JctIndexFromTag(3)).JPresKnown.Pressure = 25
+        SolverTests.SetInWindow(Of PumpForm)(j, Sub(f)
+                                                    f.OPT_Type_PressureRiseFixed.Checked = True
+                                                    f.TXT_AssignedFlowPressure.Text = "4"
+                                                    Change_ComboBox_ListIndex(f.CMB_FlowPressureUnits, "psid", False, False, False)
+                                                    f.CHK_CheckValve.Checked = True
+                                                    f.BTN_OK.PerformClick()
+                                                End Sub)
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(PipeResults(1).Mdot, -0.000001, 0.000001)
+    End Sub
+
+    ' Compressor J2 between 14.7 and 14.7 psia, its curve the head H = 1200 - 20000 mdot^2
+    ' (meters, lbm/sec; the points (0, 1200), (0.1, 1000), (0.2, 400)) typed in its curve window,
+    ' adiabatic: rise rho1 g H / gc, outlet at T1 r^(0.4/1.4), at which pipe 2 carries the gas.
+    ' Hand: mdot = 0.061628 lbm/s, H 1124.0 m = 3687.8 ft at rho1 0.07052 lbm/ft3, 13.7873 ->
+    ' 15.5933 psia, outlet 546.56 R (the same numbers as feet: 0.033636).
+    <Fact>
+    Public Sub CompressorHeadCurveInMetresGivesItsRise()
+        Dim j As Integer = SolverTests.BuildJunctionModel(JunctionTypeEnum.PUMP, 1)
+        JctObj(JctIndexFromTag(1)).JPresKnown.Pressure = 14.7
+        SetCurveInWindow(Of PumpForm)(j, Sub(f)
+                                             f.BTN_PumpConfig.PerformClick()
+                                             f.BTN_OK.PerformClick()
+                                         End Sub, {New String() {"0", "1200"}, New String() {"0.1", "1000"}, New String() {"0.2", "400"}}, {"Head", "meters"})
+        Assert.Equal("meters", JctObj(j).JPump.PressureUnits)
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(PipeResults(1).Mdot, 0.061628 * 0.999, 0.061628 * 1.001)
+        Assert.InRange(JctResults(j).PStagOut, 15.5933 - 0.002, 15.5933 + 0.002)
+    End Sub
+
+    ' One pipe, 100 ft of 0.1 ft, 20 to 14.7 psia, a helical tube on a 6 inch coil (d/Dc = 0.2):
+    ' Ito's turbulent coil friction f_c = f (Re (d/Dc)^2)^(1/20). Hand: Re 102890, f 0.01788 x
+    ' 1.5161 = 0.02711, mdot = 0.098466 lbm/s (straight 0.123277).
+    <Fact>
+    Public Sub HelicalTubeTakesTheCoilFriction()
+        BuildTwoPressureModel(20, 68, 100, 0.1)
+        SetPipeInWindow(1, Sub(f)
+                               f.CMB_Geometry.SelectedIndex = f.CMB_Geometry.AFTListGetIndex(PipeGeomEnum.pipeGeomHelical)
+                               f.TXT_NonCylinder1.Text = "6"
+                               Change_ComboBox_ListIndex(f.CMB_NonCylinder1Units, "inches", False, False, False)
+                               f.BTN_OK.PerformClick()
+                           End Sub)
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(PipeResults(1).Mdot, 0.098466 * 0.999, 0.098466 * 1.001)
+    End Sub
+
+    ' J1 24 psia at 0 ft, J2 15 psia at 2500 ft (its window), 1800 ft of 0.12 ft pipe (A =
+    ' 0.011310 ft2), 0.35 g in System Properties: the elevation term 2 Pm^2 (0.35) dz / (Z R T),
+    ' Pm = 19.5 psia, rho_m 0.09983 lbm/ft3 (Z 0.99931), 0.6066 psi. Hand: Re 48710, f 0.02101,
+    ' mdot = 0.056047 lbm/s (at 1 g 0.051679).
+    <Fact>
+    Public Sub SystemGravityScalesTheElevationTerm()
+        BuildTwoPressureModel(24, 68, 1800, 0.12)
+        JctObj(JctIndexFromTag(2)).JPresKnown.Pressure = 15
+        SolverTests.SetInWindow(Of PressureJctForm)(JctIndexFromTag(2), Sub(f)
+                                                                          f.TXT_Elevation.Text = "2500"
+                                                                          Change_ComboBox_ListIndex(f.CMB_ElevationUnits, "feet", False, False, False)
+                                                                          f.BTN_OK.PerformClick()
+                                                                      End Sub)
+        SetSystemProperties(Sub(f)
+                                f.TXT_Gravity.Text = "0.35"
+                                f.BTN_OK.PerformClick()
+                            End Sub)
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(PipeResults(1).Mdot, 0.056047 * 0.999, 0.056047 * 1.001)
+    End Sub
+
+    ' 14.92 to 14.7 psia, 60 ft of 0.025 ft pipe (A = 4.9087E-4 ft2), laminar below Re 5000 and
+    ' turbulent above 9000 in System Properties. Hand: laminar f = 64/Re at Re 4215 (0.01518),
+    ' mdot = 0.0010105 lbm/s (with 2300 and 4000: 0.0006952 at Re 2900).
+    <Fact>
+    Public Sub SystemTransitionReynoldsNumbersSetTheLaminarRange()
+        BuildTwoPressureModel(14.92, 68, 60, 0.025)
+        SetSystemProperties(Sub(f)
+                                f.TXT_Laminar.Text = "5000"
+                                f.TXT_Turbulent.Text = "9000"
+                                f.BTN_OK.PerformClick()
+                            End Sub)
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(PipeResults(1).Mdot, 0.0010105 * 0.999, 0.0010105 * 1.001)
+    End Sub
+
+    ' Assigned flow J2 of 40 scfm out of pipe 1, standard conditions 15 deg. C and 101.325 kPa
+    ' (14.69595 psia, 518.67 R) in System Properties: the air's density there, 14.69595 x 144 /
+    ' (0.999426 x 53.343 x 518.67) = 0.076532 lbm/ft3, gives 40/60 x 0.076532 = 0.051021 lbm/s.
+    <Fact>
+    Public Sub StandardVolumeFlowTakesTheStandardDensity()
+        Dim j As Integer = SolverTests.BuildJunctionModel(JunctionTypeEnum.FLOW_KNOWN, 0)
+        SolverTests.SetInWindow(Of FlowJctForm)(j, Sub(f)
+                                                       f.OPT_Location_Outflow.Checked = True
+                                                       f.TXT_Flow.Text = "40"
+                                                       Change_ComboBox_ListIndex(f.CMB_FlowUnits, "scfm", False, False, False)
+                                                       f.CMB_Fluid.SelectedIndex = 0
+                                                       f.BTN_OK.PerformClick()
+                                                   End Sub)
+        SetSystemProperties(Sub(f)
+                                f.TXT_STPTemperature.Text = "15"
+                                Change_ComboBox_ListIndex(f.CMB_STPTemperatureUnits, "deg. C", False, False, False)
+                                f.TXT_STPPressure.Text = "101.325"
+                                Change_ComboBox_ListIndex(f.CMB_STPPressureUnits, "kPa", False, False, False)
+                                f.BTN_OK.PerformClick()
+                            End Sub)
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(PipeResults(1).Mdot, 0.051021 * 0.999, 0.051021 * 1.001)
+    End Sub
+
+End Class
