@@ -873,7 +873,7 @@ Partial Friend Class CJctPump
         Return Power
     End Function
 
-    Private Function CalcMotorEfficiency(ByRef PowerBtuPerSec As Double) As Double
+    Friend Function CalcMotorEfficiency(ByRef PowerBtuPerSec As Double) As Double
         Dim MotorEfficiencyValue As Double
         Dim PowerArgument As Single
         Dim InterpolatedValue As Double

@@ -109,7 +109,7 @@ Partial Friend Class CJctPump
 		End Select
 	End Function
 
-	Private Function CalcVFDEfficiency(ByRef PowerBtuPerSec As Double) As Double
+	Friend Function CalcVFDEfficiency(ByRef PowerBtuPerSec As Double) As Double
 		Dim dblVFDEff As Double
 		Dim snglPower As Single
 		Dim snglOverUnderValue As Single

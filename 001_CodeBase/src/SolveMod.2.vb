@@ -24,6 +24,9 @@ Partial Module SolveMod
         kPressureGradient
         kHeatRate
         kFraction
+        kVolume
+        kMass
+        kEnergy
     End Enum
 
     ''' <summary>
@@ -65,6 +68,12 @@ Partial Module SolveMod
                 F = Convert_To_Btu_p_s(Units)
             Case ValueKindEnum.kFraction
                 F = Convert_To_Decimal(Units)
+            Case ValueKindEnum.kVolume
+                F = Convert_To_Feet_Cubed(Units)
+            Case ValueKindEnum.kMass
+                F = Convert_To_lbm(Units)
+            Case ValueKindEnum.kEnergy
+                Return Value * Convert_To_kW_hr("Btu") / Convert_To_kW_hr(Units)
             Case Else
                 Return Value
         End Select
@@ -317,6 +326,12 @@ Partial Module SolveMod
                     Case valvesumOutputEnum.valvesumState : V = JctValue(j, JctOutputParameters.OUT_JCT_STATE, Kind)
                     Case valvesumOutputEnum.valvesumK : V = ValveOperatingK(j)
                     Case valvesumOutputEnum.valvesumCv, valvesumOutputEnum.valvesumCvEst : V = ValveOperatingCv(j)
+                    Case valvesumOutputEnum.valvesumKv, valvesumOutputEnum.valvesumKvEst : V = ValveOperatingCv(j) : If V > GetSpecialOutputFlags(0, True) Then V = Cv_To_Kv(CSng(V))
+                    Case valvesumOutputEnum.valvesumArea : V = ValveFlowArea(j) : Kind = ValueKindEnum.kArea
+                    Case valvesumOutputEnum.valvesumOrificeArea, valvesumOutputEnum.valvesumOrificeDiameter : V = ValveOrificeValue(j, ParamID, Kind)
+                    Case valvesumOutputEnum.valvesumFP, valvesumOutputEnum.valvesumFR, valvesumOutputEnum.valvesumRev : V = ValveISAValue(j, ParamID)
+                    Case valvesumOutputEnum.valvesumVolumeFlowAcc : V = SummaryAccValue(j, ParamID) : Kind = ValueKindEnum.kVolume
+                    Case valvesumOutputEnum.valvesumMassFlowAcc : V = SummaryAccValue(j, ParamID) : Kind = ValueKindEnum.kMass
                     Case valvesumOutputEnum.valvesumOpenPct : V = ValveOpenPercent(j) : If V > GetSpecialOutputFlags(0, True) Then V = V / 100 : Kind = ValueKindEnum.kFraction
                 End Select
                 V = SummaryStepValue(TransObjTypeEnum.TransObjTypeValve, j, i, ParamID, TimeStep, V)
@@ -345,6 +360,7 @@ Partial Module SolveMod
                     Case tanksumOutputEnum.TanksumNetVolumeFlow : V = JctValue(j, JctOutputParameters.OUT_JCT_VOL_FLOW, Kind)
                     Case tanksumOutputEnum.tanksumTemperature : V = JctValue(j, JctOutputParameters.OUT_JCT_TO_IN, Kind)
                     Case tanksumOutputEnum.TanksumSurfaceElev : V = JctValue(j, JctOutputParameters.OUT_JCT_ELEV_IN, Kind)
+                    Case tanksumOutputEnum.TanksumMassFlowAcc : V = SummaryAccValue(j, ParamID) : Kind = ValueKindEnum.kMass
                 End Select
                 V = SummaryStepValue(TransObjTypeEnum.TransObjTypeTank, j, i, ParamID, TimeStep, V)
             End If
@@ -377,9 +393,16 @@ Partial Module SolveMod
                         End With
                     Case pumpsumOutputEnum.pumpsumBEP, pumpsumOutputEnum.pumpsumBEPMass, pumpsumOutputEnum.pumpsumPctBEP : V = PumpBEPValue(j, ParamID, Kind)
                     Case pumpsumOutputEnum.pumpsumSpeed : V = JctResults(j).Speed : Kind = ValueKindEnum.kFraction
-                    Case pumpsumOutputEnum.pumpsumOverallEff : V = JctResults(j).Efficiency : Kind = ValueKindEnum.kFraction
-                    Case pumpsumOutputEnum.pumpsumOverallPower : V = JctResults(j).Power : Kind = ValueKindEnum.kHeatRate
+                    Case pumpsumOutputEnum.pumpsumOverallEff, pumpsumOutputEnum.pumpsumOverallPower, pumpsumOutputEnum.pumpsumIdealPower To pumpsumOutputEnum.pumpsumVFDEff : V = PumpPowerValue(j, ParamID, Kind)
                     Case pumpsumOutputEnum.pumpsumCompRatio : V = SafeDiv(JctResults(j).PStagOut, JctResults(j).PStagIn) : Kind = ValueKindEnum.kFraction
+                    Case pumpsumOutputEnum.pumpsumPoly : V = PumpPolytropicConstant(j)
+                    Case pumpsumOutputEnum.pumpsumPStaticIn : V = JctValue(j, JctOutputParameters.OUT_JCT_P_IN, Kind)
+                    Case pumpsumOutputEnum.pumpsumPStaticOut : V = JctValue(j, JctOutputParameters.OUT_JCT_P_OUT, Kind)
+                    Case pumpsumOutputEnum.pumpsumPStagIn : V = JctValue(j, JctOutputParameters.OUT_JCT_PO_IN, Kind)
+                    Case pumpsumOutputEnum.pumpsumPStagOut : V = JctValue(j, JctOutputParameters.OUT_JCT_PO_OUT, Kind)
+                    Case pumpsumOutputEnum.pumpsumVolumeFlowAcc : V = SummaryAccValue(j, ParamID) : Kind = ValueKindEnum.kVolume
+                    Case pumpsumOutputEnum.pumpsumMassFlowAcc : V = SummaryAccValue(j, ParamID) : Kind = ValueKindEnum.kMass
+                    Case pumpsumOutputEnum.pumpsumOverallPowerAcc To pumpsumOutputEnum.pumpsumMotorPowerAcc : V = SummaryAccValue(j, ParamID) : Kind = ValueKindEnum.kEnergy
                 End Select
                 V = SummaryStepValue(TransObjTypeEnum.TransObjTypePump, j, i, ParamID, TimeStep, V)
             End If
@@ -409,6 +432,10 @@ Partial Module SolveMod
                     Case hexsumOutputEnum.hexsumTIn : V = JctValue(j, JctOutputParameters.OUT_JCT_T_IN, Kind)
                     Case hexsumOutputEnum.hexsumTOut : V = JctValue(j, JctOutputParameters.OUT_JCT_T_OUT, Kind)
                     Case hexsumOutputEnum.hexsumDTLoss : V = JctResults(j).TStaticIn - JctResults(j).TStaticOut : Kind = ValueKindEnum.kTempDiff
+                    Case hexsumOutputEnum.hexsumDToLoss : V = -JctValue(j, JctOutputParameters.OUT_JCT_DTO, Kind)
+                    Case hexsumOutputEnum.hexsumToIn : V = JctValue(j, JctOutputParameters.OUT_JCT_TO_IN, Kind)
+                    Case hexsumOutputEnum.hexsumToOut : V = JctValue(j, JctOutputParameters.OUT_JCT_TO_OUT, Kind)
+                    Case hexsumOutputEnum.hexsumMassFlowAcc : V = SummaryAccValue(j, ParamID) : Kind = ValueKindEnum.kMass
                     Case hexsumOutputEnum.hexsumHeatRateIn : V = JctValue(j, JctOutputParameters.OUT_JCT_HEAT_RATE, Kind)
                     Case hexsumOutputEnum.hexsumSecondFluidInTemp, hexsumOutputEnum.hexsumSecondFluidOutTemp : V = HexSecondStreamT(j, ParamID = hexsumOutputEnum.hexsumSecondFluidOutTemp) : Kind = ValueKindEnum.kTemperature
                 End Select

@@ -249,4 +249,175 @@ Partial Module SolveMod
         Return GetSpecialOutputFlags(3)
     End Function
 
+    ''' <summary>
+    ''' The summaries' accumulated values in a time simulation, SumAcc(j, ParamID) in solver units
+    ''' (ft3, lbm, Btu), and the rates they integrate at the last solved step, SumAccRates.
+    ''' </summary>
+    Private SumAcc(,) As Double
+    Private SumAccRates(,) As Double
+
+    ''' <summary>
+    ''' After each solved step of a time simulation (FirstStep the start): each accumulated column
+    ''' of the summaries takes its rate (a compressor's volumetric and mass flow and its overall,
+    ''' ideal, shaft and motor input power, a valve's volumetric and mass flow, a heat exchanger's
+    ''' mass flow, a tank's net mass flow into it) integrated from the start time by the trapezoid
+    ''' rule over the time steps.
+    ''' </summary>
+    Private Sub AccumulateSummaries(ByVal FirstStep As Boolean)
+        Dim Acc() As Integer = {pumpsumOutputEnum.pumpsumVolumeFlowAcc, pumpsumOutputEnum.pumpsumMassFlowAcc, pumpsumOutputEnum.pumpsumOverallPowerAcc, pumpsumOutputEnum.pumpsumIdealPowerAcc, pumpsumOutputEnum.pumpsumShaftPowerAcc, pumpsumOutputEnum.pumpsumMotorPowerAcc,
+            valvesumOutputEnum.valvesumVolumeFlowAcc, valvesumOutputEnum.valvesumMassFlowAcc, hexsumOutputEnum.hexsumMassFlowAcc, tanksumOutputEnum.TanksumMassFlowAcc}
+        Dim Rate() As Integer = {pumpsumOutputEnum.pumpsumVolumeFlow, pumpsumOutputEnum.pumpsumMassFlow, pumpsumOutputEnum.pumpsumOverallPower, pumpsumOutputEnum.pumpsumIdealPower, pumpsumOutputEnum.pumpsumShaftPower, pumpsumOutputEnum.pumpsumMotorPower,
+            valvesumOutputEnum.valvesumVolumeFlow, valvesumOutputEnum.valvesumMassFlow, hexsumOutputEnum.hexsumMassFlow, tanksumOutputEnum.TanksumNetMassFlow}
+        Dim Grids() As Integer = {OutputForm.summarygridEnum.summarygridPump, OutputForm.summarygridEnum.summarygridPump, OutputForm.summarygridEnum.summarygridPump, OutputForm.summarygridEnum.summarygridPump, OutputForm.summarygridEnum.summarygridPump, OutputForm.summarygridEnum.summarygridPump,
+            OutputForm.summarygridEnum.summarygridValve, OutputForm.summarygridEnum.summarygridValve, OutputForm.summarygridEnum.summarygridHex, OutputForm.summarygridEnum.summarygridTank}
+        Dim NumObjs As Integer
+        Dim Objs() As Integer = Nothing
+        Dim Values() As Double = Nothing
+
+        If FirstStep Then
+            ReDim SumAcc(MaxJctIndex, pumpsumOutputEnum.pumpsumMotorPowerAcc)
+            ReDim SumAccRates(MaxJctIndex, pumpsumOutputEnum.pumpsumMotorPowerAcc)
+        End If
+        For k As Integer = 0 To Acc.Length - 1
+            Call GetMSRowIndexForSummary(Grids(k), NumObjs, Objs)
+            If NumObjs = 0 Then Continue For
+            Call GetSummaryOutputVars(Grids(k), NumObjs, Objs, Values, Rate(k), "", -1)
+            For i As Integer = 1 To NumObjs
+                Dim V As Double = If(Values(i) > GetSpecialOutputFlags(0, True), Values(i), 0)
+                If Not FirstStep Then SumAcc(Objs(i), Acc(k)) += (SumAccRates(Objs(i), Acc(k)) + V) / 2 * TransientControl.TimeStepSeconds
+                SumAccRates(Objs(i), Acc(k)) = V
+            Next i
+        Next k
+    End Sub
+
+    ''' <summary>
+    ''' Accumulated value ParamID of junction j up to the last solved step of a time simulation; 0
+    ''' after a steady run, which accumulates nothing.
+    ''' </summary>
+    Private Function SummaryAccValue(ByVal j As Integer, ByVal ParamID As Integer) As Double
+        If Not IsTransientRun(runsolverEnum.runsolverNormal) OrElse SumAcc Is Nothing OrElse j > SumAcc.GetUpperBound(0) Then Return 0
+        Return SumAcc(j, ParamID)
+    End Function
+
+    ''' <summary>
+    ''' Flow area (ft2) of valve or control valve junction j at its operating Cv by the Cv and area
+    ''' columns of its open percentage data (GetAreaFromCV, in the data's area units); N/A for the
+    ''' others and without data.
+    ''' </summary>
+    Private Function ValveFlowArea(ByVal j As Integer) As Double
+        Dim Cv As Single = CSng(ValveOperatingCv(j))
+        Dim Area As Double = GetSpecialOutputFlags(3)
+        Dim Units As String = ""
+
+        Select Case JctObj(j).JctType
+            Case JunctionTypeEnum.VALVE
+                Area = JctObj(j).JValve.GetAreaFromCV(Cv) : Units = JctObj(j).JValve.OpenPctInfo.YUnits(2)
+            Case JunctionTypeEnum.CONTROL_VALVE
+                Area = JctObj(j).JControlValve.GetAreaFromCV(Cv) : Units = JctObj(j).JControlValve.OpenPctInfo.YUnits(2)
+        End Select
+        If Area <= GetSpecialOutputFlags(0, True) Or Not UnitsExist(Units) Then Return GetSpecialOutputFlags(3)
+        Return Area * Convert_To_Feet_Squared(Units)
+    End Function
+
+    ''' <summary>
+    ''' Area (ft2, Kind area) or diameter (ft, Kind length) of the sharp-edged orifice of discharge
+    ''' coefficient 0.6 that passes the flow of valve junction j at its pressure drop: with its
+    ''' operating K on the area of its loss A, mdot = A (2 rho gc dP / K)^0.5 = 0.6 Ao (2 rho gc
+    ''' dP)^0.5 gives Ao = A / (0.6 K^0.5); N/A for no loss.
+    ''' </summary>
+    Private Function ValveOrificeValue(ByVal j As Integer, ByVal ParamID As Integer, ByRef Kind As ValueKindEnum) As Double
+        Dim K As Double = ValveOperatingK(j)
+        Dim Area As Double
+
+        If K <= 0 Then Return GetSpecialOutputFlags(3)
+        Area = JctLossArea(j) / (0.6 * Math.Sqrt(K))
+        If ParamID = valvesumOutputEnum.valvesumOrificeArea Then Kind = ValueKindEnum.kArea : Return Area
+        Kind = ValueKindEnum.kLength
+        Return Math.Sqrt(4 * Area / Math.PI)
+    End Function
+
+    ''' <summary>
+    ''' FP, FR or the valve Reynolds number (ParamID) of valve, check valve or relief valve junction
+    ''' j whose loss is its Cv or Kv, by ANSI/ISA-75.01.01: FP its piping geometry factor
+    ''' (UpdateLossFactor); Rev = N4 Fd Q / (nu (Cv FL)^0.5) (FL^2 Cv^2 / (N2 d^4) + 1)^0.25 at its
+    ''' operating Cv, inlet volumetric flow Q (gpm) and kinematic viscosity nu (cSt), N4 17300, N2
+    ''' 890, d the inside diameter (inches) of the area of its loss, with the Fd and FL entered in
+    ''' its window; FR the lesser of 1 + 0.33 FL^0.5 / n^0.25 log10(Rev / 10000) and 0.026 / FL
+    ''' (n Rev)^0.5, n = N2 / (Cv / d^2)^2, at most 1. N/A for the other valves, and Rev and FR
+    ''' without Fd and FL or flow.
+    ''' </summary>
+    Private Function ValveISAValue(ByVal j As Integer, ByVal ParamID As Integer) As Double
+        Dim IsCv As Boolean
+        Dim FP, Fd, FL, Cv, dIn, Q, Nu, Rev, N As Double
+
+        With JctObj(j)
+            Select Case .JctType
+                Case JunctionTypeEnum.VALVE
+                    IsCv = (.JValve.LossType = 0 Or .JValve.LossType = 7) : FP = .JValve.FP : Fd = .JValve.FD : FL = .JValve.FL
+                Case JunctionTypeEnum.CHECK_VALVE
+                    IsCv = (.JCheckValve.LossType = 0 Or .JCheckValve.LossType = 7) : FP = .JCheckValve.FP : Fd = .JCheckValve.FD : FL = .JCheckValve.FL
+                Case JunctionTypeEnum.RELIEF_VALVE
+                    IsCv = (.JReliefValve.LossType = 0 Or .JReliefValve.LossType = 5 Or .JReliefValve.LossType = 7 Or .JReliefValve.LossType = 8) : FP = .JReliefValve.FP : Fd = .JReliefValve.FD : FL = .JReliefValve.FL
+            End Select
+        End With
+        If Not IsCv Then Return GetSpecialOutputFlags(3)
+        If ParamID = valvesumOutputEnum.valvesumFP Then Return FP
+        Cv = ValveOperatingCv(j)
+        If Fd <= 0 Or FL <= 0 Or Cv <= 0 Then Return GetSpecialOutputFlags(3)
+        dIn = Math.Sqrt(4 * JctLossArea(j) / Math.PI) * 12
+        With JctResults(j)
+            Q = SafeDiv(.MdotThru, .RhoIn) * 448.831
+            Nu = SafeDiv(GasViscosity(.TStagIn, .PStagIn), .RhoIn) * 92903.04
+        End With
+        Rev = 17300 * Fd * Q / (Nu * Math.Sqrt(Cv * FL)) * (FL ^ 2 * Cv ^ 2 / (890 * dIn ^ 4) + 1) ^ 0.25
+        If ParamID = valvesumOutputEnum.valvesumRev Then Return Rev
+        N = 890 / (Cv / dIn ^ 2) ^ 2
+        Return Math.Min(1, Math.Min(1 + 0.33 * Math.Sqrt(FL) / N ^ 0.25 * Math.Log10(Rev / 10000), 0.026 / FL * Math.Sqrt(N * Rev)))
+    End Function
+
+    ''' <summary>
+    ''' Power (Btu/sec) or efficiency (a fraction) ParamID of compressor station j from its solved
+    ''' power and efficiency (StorePumpResults): the ideal power, the power at its shaft and the
+    ''' compressor's efficiency, the ideal over the shaft power; its motor's and drive's efficiencies
+    ''' from its motor and VFD efficiency data (N/A without), at the shaft and the motor input
+    ''' power, which the motor input power and the overall power take in; the overall efficiency,
+    ''' the ideal over the overall power.
+    ''' </summary>
+    Private Function PumpPowerValue(ByVal j As Integer, ByVal ParamID As Integer, ByRef Kind As ValueKindEnum) As Double
+        Dim Pump As CJctPump = JctObj(j).JPump
+        Dim Shaft As Double = JctResults(j).Power
+        Dim Ideal As Double = Shaft * JctResults(j).Efficiency
+        Dim MotorEff As Double = Pump.CalcMotorEfficiency(Shaft)
+        Dim Motor As Double = If(MotorEff > 0, Shaft / MotorEff, Shaft)
+        Dim VFDEff As Double = Pump.CalcVFDEfficiency(Motor)
+        Dim Overall As Double = If(VFDEff > 0, Motor / VFDEff, Motor)
+
+        Kind = ValueKindEnum.kHeatRate
+        Select Case ParamID
+            Case pumpsumOutputEnum.pumpsumIdealPower : Return Ideal
+            Case pumpsumOutputEnum.pumpsumShaftPower : Return Shaft
+            Case pumpsumOutputEnum.pumpsumMotorPower : Return Motor
+            Case pumpsumOutputEnum.pumpsumOverallPower : Return Overall
+        End Select
+        Kind = ValueKindEnum.kFraction
+        Select Case ParamID
+            Case pumpsumOutputEnum.pumpsumPumpEff : Return JctResults(j).Efficiency
+            Case pumpsumOutputEnum.pumpsumMotorEff : Return MotorEff
+            Case pumpsumOutputEnum.pumpsumVFDEff : Return VFDEff
+        End Select
+        Return SafeDiv(Ideal, Overall)
+    End Function
+
+    ''' <summary>
+    ''' Effective polytropic constant n of compressor station j from its solved stagnation states,
+    ''' T2 / T1 = (P2 / P1)^((n - 1) / n): n = 1 / (1 - ln(T2 / T1) / ln(P2 / P1)); N/A without a
+    ''' pressure rise.
+    ''' </summary>
+    Private Function PumpPolytropicConstant(ByVal j As Integer) As Double
+        With JctResults(j)
+            If .PStagIn <= 0 Or .TStagIn <= 0 OrElse .PStagOut <= .PStagIn Then Return GetSpecialOutputFlags(3)
+            Return SafeDiv(1, 1 - Math.Log(.TStagOut / .TStagIn) / Math.Log(.PStagOut / .PStagIn))
+        End With
+    End Function
+
 End Module

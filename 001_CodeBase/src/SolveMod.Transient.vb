@@ -81,6 +81,7 @@ Partial Module SolveMod
         If SolverError <> SolverErrorEnum.NO_ERRORS Then Exit Sub
         Call StoreResults()
         Call CheckJctEvents()
+        Call AccumulateSummaries(True)
 
         TransOutFile.CreateAndOpenFile()
         If SolverError <> SolverErrorEnum.NO_ERRORS Then
@@ -104,6 +105,7 @@ Partial Module SolveMod
                 If SolverError <> SolverErrorEnum.NO_ERRORS Then Exit For
                 Call StoreResults()
                 Call CheckJctEvents()
+                Call AccumulateSummaries(False)
                 If TimeStep Mod TransientControl.Frequency = 0 Then TransOutFile.WriteCurrentOutput()
             Next TimeStep
         Finally

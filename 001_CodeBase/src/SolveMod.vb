@@ -1634,13 +1634,14 @@ Module SolveMod
     ''' <summary>
     ''' Speed (a fraction of the curve's) at which pump or compressor station j gives the rise DP
     ''' (psid) at the flow Mdot (lbm/sec) for the inlet pressure Pa: SpeedSolver for a pump that
-    ''' runs at its entered speed, else by bisection on the curve (its rise growing with speed).
+    ''' runs at its entered speed and for a fixed flow, rise or ratio (no speed entered: the
+    ''' curve's), else by bisection on the curve (its rise growing with speed).
     ''' </summary>
     Private Function PumpSpeed(ByVal j As Integer, ByVal Mdot As Double, ByVal Pa As Double, ByVal DP As Double) As Double
         Dim SLo As Double = 0
         Dim SHi As Double = 1
         Dim i As Integer
-        If JctObj(j).JPump.PumpType <> 0 Then Return 0
+        If JctObj(j).JPump.PumpType <> 0 Then Return JctObj(j).JPump.SpeedSolver
         If JctObj(j).JPump.ControlType = 0 Then Return JctObj(j).JPump.SpeedSolver
         Do While PumpRise(j, Mdot, Pa, SHi) < DP And i < 20
             SHi = 2 * SHi

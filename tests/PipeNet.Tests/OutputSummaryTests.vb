@@ -298,4 +298,91 @@ Public Class OutputSummaryTests
         Assert.InRange(CDbl(Grid.TextMatrix(1, Col)), 34.474 - 0.005, 34.474 + 0.005)
     End Sub
 
+    ''' <summary>In the Output Control's tab TabName ("ot" and the summary's type), the parameters Names added to the columns.</summary>
+    Private Shared Sub PickColumns(ByVal f As OutputPreferenceForm, ByVal TabName As String, ByVal ParamArray Names() As String)
+        f.TBS_OutputType.SelectedTab = f.TBS_OutputType.TabPages(TabName)
+        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.TBS_OutputType, {EventArgs.Empty})
+        f.LST_OutputTypeParameters.ClearSelected()
+        For Each Name As String In Names
+            f.LST_OutputTypeParameters.SetSelected(f.LST_OutputTypeParameters.AFTListGetIndex(Name), True)
+        Next
+        f.BTN_AddOutputParam.PerformClick()
+    End Sub
+
+    ' The chain model run as a time simulation of 1 s in steps of 0.5 s (its boundaries hold, so
+    ' each step is the steady solution; hand values as above), with Fd 0.46 and FL 0.9 entered for
+    ' the valve J3 and open percentage data for the PRV J5 (0 % at Cv 0 and area 0, 100 % at Cv 10
+    ' and 2 inches2). Compressor: ideal power mdot cp T1 (r^(0.4/1.4) - 1) = 0.68007 Btu/s, shaft
+    ' and motor input power (no motor data) 0.68007 / 0.8 = 0.85009 Btu/s, polytropic constant
+    ' 1 / (1 - ln(564.413 / 527.67) / ln(1.20893)) = 1.54988, suction 23.9050 psia static,
+    ' discharge 28.9314 psia stagnation, 100 % speed (no speed for a fixed rise: the curve's).
+    ' Valve J3: Kv = 0.865 Cv = 21.625; equivalent orifice (Cd 0.6) A / (0.6 K^0.5) = 0.0076134
+    ' ft2, 0.098456 ft; FP 1 (valve and pipe of one size); ISA-75.01 Rev = 17300 Fd Q / (nu (Cv
+    ' FL)^0.5) (FL^2 Cv^2 / (890 d^4) + 1)^0.25 with Q 313.44 gpm and nu 8.6342 cSt at 28.870
+    ' psia, 564.413 deg. R (Sutherland): 61714, turbulent, FR 1. PRV: flow area 5.6278 / 10 x 2 =
+    ' 1.12556 inches2 = 0.0078164 ft2. Heat exchanger: T Stag. in 564.413, out 746.461 deg. R,
+    ' drop -182.048 deg. R. Accumulated over 1 s: 0.096412 lbm through the valve and into the tank,
+    ' 0.68007 Btu of ideal work.
+    <Fact>
+    Public Sub SummaryColumnsPickedInTheOutputControlGiveTheHandValues()
+        ' The time simulation module granted, its output parameters offered, as its activation does.
+        XTSEnabled = True
+        SetUpOutputParamObjects()
+        BuildChainModel()
+        SetInWindow(Of ValveForm)(3, Sub(f)
+                                         f.TXT_FD.Text = "0.46"
+                                         f.TXT_FL.Text = "0.9"
+                                         f.BTN_OK.PerformClick()
+                                     End Sub)
+        SetInWindow(Of ControlValveForm)(5, Sub(f)
+                                                For Each Cell As String() In {New String() {"1", "1", "0"}, New String() {"1", "2", "0"}, New String() {"1", "3", "0"}, New String() {"2", "1", "100"}, New String() {"2", "2", "10"}, New String() {"2", "3", "2"}}
+                                                    f.GRD_PctOpen.TextMatrix(CInt(Cell(0)), CInt(Cell(1))) = Cell(2)
+                                                Next
+                                                f.CMB_FlowAreaUnits.Text = "inches2"
+                                                f.BTN_OK.PerformClick()
+                                            End Sub)
+        TransientTests.SetTimes(0.5, 1)
+        Dialogs.Answer(Of OutputPreferenceForm)(Sub(f)
+                                                    PickColumns(f, "ot21", "Power Ideal", "Power Shaft", "Power Motor Input", "Polytropic constant", "Pressure Suction Static", "Pressure Discharge Stagnation", "Power Ideal Accumulated")
+                                                    PickColumns(f, "ot23", "Kv", "Flow Area", "Equivalent Orifice Area", "Equivalent Orifice Diameter", "FP Correction", "FR Correction", "Valve Reynolds Number", "Mass Flow Rate Accumulated")
+                                                    PickColumns(f, "ot22", "Temperature Drop Stagnation", "Temperature Inlet Stagnation", "Temperature Outlet Stagnation")
+                                                    PickColumns(f, "ot26", "Mass Flow Rate Accumulated")
+                                                    f.BTN_OK.PerformClick()
+                                                End Sub)
+        FORMMDI.MNU_AnalysisOutput()
+        OutputData.Digits = 8
+
+        FORMMDI.MNU_AnalysisRun()
+
+        ' (The Output Control's OK leaves an empty time format, whose message is not this test's.)
+        Assert.True(SolverConverged, SolverMessage)
+        Dim Near = Sub(Grid As RENVEVIAGrid, Tag As Integer, Header As String, Hand As Double, Tol As Double) Assert.InRange(Cell(Grid, Tag, Header), Hand - Tol, Hand + Tol)
+        With FORMOutput
+            Dim Pump As RENVEVIAGrid = .GRDLST_Summary(OutputForm.summarygridEnum.summarygridPump)
+            Dim Valve As RENVEVIAGrid = .GRDLST_Summary(OutputForm.summarygridEnum.summarygridValve)
+            Dim Hex As RENVEVIAGrid = .GRDLST_Summary(OutputForm.summarygridEnum.summarygridHex)
+            ' Powers in hp (0.706787 Btu/s), work in kW-hr (3412.14 Btu).
+            Near(Pump, 2, "Ideal Power", 0.68007 / 0.706787, 0.002)
+            Near(Pump, 2, "Shaft Power", 0.85009 / 0.706787, 0.002)
+            Near(Pump, 2, "Motor Input Power", 0.85009 / 0.706787, 0.002)
+            Near(Pump, 2, "Ideal Power Acc.", 0.68007 / 3412.14, 0.0000004)
+            Near(Pump, 2, "Poly Constant", 1.54988, 0.0001)
+            Near(Pump, 2, "P Static Suction", 23.905, 0.001)
+            Near(Pump, 2, "P Stag. Disc.", 28.9314, 0.001)
+            Near(Pump, 2, "Speed", 100, 0.001)
+            Near(Valve, 3, "Kv", 25 * 0.865, 0.002)
+            Near(Valve, 3, "Eq. Orifice Area", 0.0076134, 0.000001)
+            Near(Valve, 3, "Eq. Orifice Diameter", 0.098456 * 12, 0.0002)
+            Near(Valve, 3, "FP", 1, 0.000001)
+            Near(Valve, 3, "FR", 1, 0.000001)
+            Near(Valve, 3, "Re Valve", 61714, 150)
+            Near(Valve, 3, "Mass Flow Acc.", 0.096412, 0.0001)
+            Near(Valve, 5, "Flow Area", 0.0078164, 0.000005)
+            Near(Hex, 4, "dT Stag.", -182.048, 0.1)
+            Near(Hex, 4, "T Stag. Inlet", 564.413 - 459.67, 0.01)
+            Near(Hex, 4, "T Stag. Outlet", 746.461 - 459.67, 0.1)
+            Near(.GRDLST_Summary(OutputForm.summarygridEnum.summarygridTank), 6, "Mass Flow Acc.", 0.096412, 0.0001)
+        End With
+    End Sub
+
 End Class

@@ -49,7 +49,7 @@ Public Class TransientTests
     End Sub
 
     ''' <summary>Time simulation chosen and its times set as the Transient Control window's OK leaves them.</summary>
-    Private Shared Sub SetTimes(ByVal TimeStep As Single, ByVal Frequency As Integer)
+    Friend Shared Sub SetTimes(ByVal TimeStep As Single, ByVal Frequency As Integer)
         FORMMDI.AnalysisType = analysisTypeEnum.analysisTypeTransientXTS
         With TransientControl
             .StartTime = 0 : .StopTime = 1 : .TimeStep = TimeStep : .Frequency = Frequency
