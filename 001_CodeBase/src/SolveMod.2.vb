@@ -323,7 +323,8 @@ Partial Module SolveMod
                     Case valvesumOutputEnum.valvesumPInlet : V = JctValue(j, JctOutputParameters.OUT_JCT_P_IN, Kind)
                     Case valvesumOutputEnum.valvesumPOutlet : V = JctValue(j, JctOutputParameters.OUT_JCT_P_OUT, Kind)
                     Case valvesumOutputEnum.valvesumDPStatic : V = JctValue(j, JctOutputParameters.OUT_JCT_DP, Kind)
-                    Case valvesumOutputEnum.valvesumState : V = JctValue(j, JctOutputParameters.OUT_JCT_STATE, Kind)
+                    'the state at the time step, as the junction results keep it
+                    Case valvesumOutputEnum.valvesumState : V = JctValue(j, JctOutputParameters.OUT_JCT_STATE, Kind) : If TimeStep >= 0 Then V = TransientStepValue(TransObjTypeEnum.TransObjTypeJct, j, JctOutputParameters.OUT_JCT_STATE, TimeStep, V)
                     Case valvesumOutputEnum.valvesumK : V = ValveOperatingK(j)
                     Case valvesumOutputEnum.valvesumCv, valvesumOutputEnum.valvesumCvEst : V = ValveOperatingCv(j)
                     Case valvesumOutputEnum.valvesumKv, valvesumOutputEnum.valvesumKvEst : V = ValveOperatingCv(j) : If V > GetSpecialOutputFlags(0, True) Then V = Cv_To_Kv(CSng(V))

@@ -105,10 +105,11 @@ Partial Module SolveMod
     ''' <summary>
     ''' Text of the text-only parameter ParamID of junction j in summary Index: its name, a valve's
     ''' or tank's type, and a valve's state at time step TimeStep (closed without flow, a control
-    ''' valve that has failed on either side failed open or closed, else open).
+    ''' valve that has failed on either side at that step failed open or closed, else open).
     ''' </summary>
     Private Function SummaryText(ByVal Index As Integer, ByVal j As Integer, ByVal ParamID As Integer, ByVal TimeStep As Integer) As String
         Dim Flow() As Double = Nothing
+        Dim Failed() As Double = Nothing
         Dim IsValve As Boolean = (Index = OutputForm.summarygridEnum.summarygridValve Or Index = OutputForm.summarygridEnum.summarygridValveTrans)
         Dim IsTank As Boolean = (Index = OutputForm.summarygridEnum.summarygridTank Or Index = OutputForm.summarygridEnum.summarygridTankTrans)
 
@@ -117,8 +118,9 @@ Partial Module SolveMod
             If IsTank And ParamID = tanksumOutputEnum.TanksumType Then Return GetTankTypeText(.JTank.TankType)
             If IsValve And ParamID = valvesumOutputEnum.valvesumState Then
                 Call GetValveSumOutputVars(1, {0, j}, Flow, valvesumOutputEnum.valvesumMassFlow, "", 0, False, TimeStep)
+                Call GetValveSumOutputVars(1, {0, j}, Failed, valvesumOutputEnum.valvesumState, "", 0, False, TimeStep)
                 Dim State As String = If(Flow(1) > 0, "Open", "Closed")
-                If .JctType = JunctionTypeEnum.CONTROL_VALVE AndAlso .JControlValve.SolverFailureState > 0 Then State = "Failed " & State
+                If .JctType = JunctionTypeEnum.CONTROL_VALVE AndAlso Failed(1) > 0 Then State = "Failed " & State
                 Return State
             End If
             If ParamID = SummaryNameID(Index) Then Return .Name

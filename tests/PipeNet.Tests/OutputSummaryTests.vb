@@ -385,4 +385,39 @@ Public Class OutputSummaryTests
         End With
     End Sub
 
+    ' Air at 68 deg. F from J1 through pipe 1 (0.1 ft, 50 ft), a pressure reducing valve J2 (19
+    ' psia) and pipe 2 to J3 at 14.7 psia; J1's table falls from 30 psia at 0 s to 16 psia at 1 s
+    ' (steps of 0.5 s). At 0 s the valve has 30 psia upstream and holds its 19 psia (open); at 1 s
+    ' its inlet is below 16 psia, under its set pressure, so it has failed open. The valve summary
+    ' at each step shows that step's state.
+    <Fact>
+    Public Sub ValveStateOfTheStepShown()
+        XTSEnabled = True
+        BuildLine({JunctionTypeEnum.PRESSURE_KNOWN, JunctionTypeEnum.CONTROL_VALVE, JunctionTypeEnum.PRESSURE_KNOWN}, {50, 50}, 0.1)
+        JctObj(JctIndexFromTag(3)).JPresKnown.Pressure = 14.7
+        With JctObj(JctIndexFromTag(2)).JControlValve
+            .ValveType = 0 : .ControlType = 1 : .ControlValue = 19 : .ControlUnits = "psia" : .Stagnation = 0 : .LossType = -1
+        End With
+        ' J1's pressure and its table in seconds and psia, entered in its window.
+        SetInWindow(Of PressureJctForm)(1, Sub(f)
+                                               f.TXT_Pressure.Text = "30"
+                                               f.OPT_StartTransient_Time.Checked = True
+                                               For Each Cell As String() In {New String() {"1", "1", "0"}, New String() {"1", "2", "30"}, New String() {"2", "1", "1"}, New String() {"2", "2", "16"}}
+                                                   f.GRD_TransientData_FirstTransient.TextMatrix(CInt(Cell(0)), CInt(Cell(1))) = Cell(2)
+                                               Next
+                                               f.BTN_OK.PerformClick()
+                                           End Sub)
+        ModelDefined()
+        TransientTests.SetTimes(0.5, 1)
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.Empty(Dialogs.Messages)
+        Dim Grid As RENVEVIAGrid = FORMOutput.GRDLST_Summary(OutputForm.summarygridEnum.summarygridValve)
+        Dim State = Function() Grid.TextMatrix(1, Enumerable.Range(1, Grid.Cols - 1).First(Function(c) Grid.TextMatrix(0, c) = "Valve State"))
+        Assert.Equal("Failed Open", State())
+        FORMOutput.SLD_TimeStep.Value = 0
+        Assert.Equal("Open", State())
+    End Sub
+
 End Class
