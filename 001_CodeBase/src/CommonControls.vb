@@ -673,6 +673,12 @@ Partial Module CommonControls
                 End If
             End If
         Next Index
+        ' A checked list bound to its items clears its checks when one is removed: the kept ones are checked again.
+        If TypeOf List Is CheckedListBox Then
+            For Index As Integer = 0 To List.Items.Count - 1
+                CType(List, CheckedListBox).SetItemChecked(Index, True)
+            Next Index
+        End If
     End Sub
 
     ' Saves the positions of the checked (CheckedItems) or selected items, for

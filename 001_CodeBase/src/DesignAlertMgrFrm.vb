@@ -845,11 +845,11 @@ Public Class DesignAlertMgrFrm
                 If OPT_DisplayPipes_Selected.Checked Then
                     RemoveListBoxUnselectedItems(LST_ShowPipesJcts)
                 Else
-                    LoadJctsIntoListAndSelect(JunctionTypeEnum.VALVE)
-                    LoadJctsIntoListAndSelect(JunctionTypeEnum.CONTROL_VALVE)
-                    LoadJctsIntoListAndSelect(JunctionTypeEnum.CHECK_VALVE)
-                    LoadJctsIntoListAndSelect(JunctionTypeEnum.RELIEF_VALVE)
-                    LoadJctsIntoListAndSelect(JunctionTypeEnum.THREE_WAY_VALVE)
+                    LoadJctsIntoListAndSelect(JunctionTypeEnum.VALVE, True, True)
+                    LoadJctsIntoListAndSelect(JunctionTypeEnum.CONTROL_VALVE, False, True)
+                    LoadJctsIntoListAndSelect(JunctionTypeEnum.CHECK_VALVE, False, True)
+                    LoadJctsIntoListAndSelect(JunctionTypeEnum.RELIEF_VALVE, False, True)
+                    LoadJctsIntoListAndSelect(JunctionTypeEnum.THREE_WAY_VALVE, False, True)
                 End If
             Case COMPDATA.objtypesEnum.objtypeHexSummary
                 If OPT_DisplayPipes_Selected.Checked Then
@@ -898,18 +898,20 @@ Public Class DesignAlertMgrFrm
 
     ''' <summary> Loads junctions into listbox and checks those items that are currently in the design alert</summary>
     ''' <param name="JType">The junction type to load (0 for all).</param>
-    Private Sub LoadJctsIntoListAndSelect(ByVal JType As Integer)
+    ''' <param name="ClearList">False adds the junctions to the list (the valve kinds), checking those checked before it was last cleared.</param>
+    ''' <param name="ShowJctType">Adds the junction's type to its text, as the list of valves shows it.</param>
+    Private Sub LoadJctsIntoListAndSelect(ByVal JType As Integer, Optional ByVal ClearList As Boolean = True, Optional ByVal ShowJctType As Boolean = False)
 
         LoadFlag = True
         If EXE_Mode Then On Error Resume Next
         '=0 is a valid component index
-        If LoadFlag Or MaxJctIndex = 0 Then Exit Sub
+        If MaxJctIndex = 0 Then Exit Sub
 
-        Dim SavedItems As List(Of AFTListItem)
+        Static SavedItems As List(Of AFTListItem)
         Dim ItemCount As Integer = LST_ShowPipesJcts.AFTList.Count
         'first preserve items that are checked
-        SavedItems = SaveCheckedItemsInList(LST_ShowPipesJcts)
-        LoadJctsIntoList(LST_ShowPipesJcts, JType, False, 0, False, False, True, False)
+        If ClearList Then SavedItems = SaveCheckedItemsInList(LST_ShowPipesJcts)
+        LoadJctsIntoList(LST_ShowPipesJcts, JType, False, 0, False, False, ClearList, ShowJctType)
         SelectItemsInListfromListOfAFTITems(LST_ShowPipesJcts, SavedItems)
         LST_ShowPipesJcts.SelectedIndex = -1
         UpdateObjTotalLabel()

@@ -46,6 +46,22 @@ Public Class OutputSummaryTests
         OpenSpecWindow()
     End Sub
 
+    ''' <summary>
+    ''' The Design Alert Manager opened from the Design Alerts tab of the valve J3's window, Act
+    ''' answering it; then the window's OK, with the first alert checked when CheckFirst.
+    ''' </summary>
+    Private Shared Sub InValveDAManager(ByVal Act As Action(Of DesignAlertMgrFrm), ByVal CheckFirst As Boolean)
+        Dialogs.Answer(Of ValveForm)(Sub(f)
+                                         f.TAB_Specs.SelectedTab = f.TAB_DesignAlerts
+                                         f.BTN_DAManager.PerformClick()
+                                         If CheckFirst Then f.LST_DesignAlerts.SetItemChecked(0, True)
+                                         f.BTN_OK.PerformClick()
+                                     End Sub)
+        Dialogs.Answer(Of DesignAlertMgrFrm)(Act)
+        FORMWorkspace.WorkspaceJctIndex = JctIndexFromTag(3)
+        OpenSpecWindow()
+    End Sub
+
     ''' <summary>Every junction defined and the checklist updated, as the windows' OK buttons leave them.</summary>
     Private Shared Sub ModelDefined()
         For j As Integer = 1 To MaxJctIndex
@@ -218,25 +234,17 @@ Public Class OutputSummaryTests
     Public Sub ValveAlertFromTheValveWindowMarksTheValveSummary()
         BuildChainModel()
         Dim Listed As New List(Of String)
-        Dialogs.Answer(Of ValveForm)(Sub(f)
-                                         f.TAB_Specs.SelectedTab = f.TAB_DesignAlerts
-                                         f.BTN_DAManager.PerformClick()
-                                         f.LST_DesignAlerts.SetItemChecked(0, True)
-                                         f.BTN_OK.PerformClick()
-                                     End Sub)
-        Dialogs.Answer(Of DesignAlertMgrFrm)(Sub(f)
-                                                 f.BTN_CreateDesignAlert.PerformClick()
-                                                 f.TXT_DAName.Text = "Max K"
-                                                 f.CMB_DAObjectType.SelectedIndex = f.CMB_DAObjectType.FindStringExact("Valves")
-                                                 Listed.AddRange(f.LST_ShowPipesJcts.Items.Cast(Of Object).Select(Function(i) f.LST_ShowPipesJcts.GetItemText(i)))
-                                                 f.CMB_AvailableDA.SelectedIndex = f.CMB_AvailableDA.AFTListGetIndex(valvesumOutputEnum.valvesumK)
-                                                 f.TXT_DAValue.Text = "1"
-                                                 f.BTN_AddDA.PerformClick()
-                                                 f.BTN_UpdateAddDA.PerformClick()
-                                                 f.BTN_OK.PerformClick()
-                                             End Sub)
-        FORMWorkspace.WorkspaceJctIndex = JctIndexFromTag(3)
-        OpenSpecWindow()
+        InValveDAManager(Sub(f)
+                             f.BTN_CreateDesignAlert.PerformClick()
+                             f.TXT_DAName.Text = "Max K"
+                             f.CMB_DAObjectType.SelectedIndex = f.CMB_DAObjectType.FindStringExact("Valves")
+                             Listed.AddRange(f.LST_ShowPipesJcts.Items.Cast(Of Object).Select(Function(i) f.LST_ShowPipesJcts.GetItemText(i)))
+                             f.CMB_AvailableDA.SelectedIndex = f.CMB_AvailableDA.AFTListGetIndex(valvesumOutputEnum.valvesumK)
+                             f.TXT_DAValue.Text = "1"
+                             f.BTN_AddDA.PerformClick()
+                             f.BTN_UpdateAddDA.PerformClick()
+                             f.BTN_OK.PerformClick()
+                         End Sub, True)
         Assert.Equal({"3", "5"}, Listed.Select(Function(t) t.Split(CChar(vbTab))(0)))
 
         FORMMDI.MNU_AnalysisRun()
@@ -418,6 +426,29 @@ Public Class OutputSummaryTests
         Assert.Equal("Failed Open", State())
         FORMOutput.SLD_TimeStep.Value = 0
         Assert.Equal("Open", State())
+    End Sub
+
+    ' The chain model's valve window opens the Design Alert Manager; a Valves alert there lists
+    ' the valve J3 and the PRV J5. With J5 checked, Selected shows J5 alone, and All lists both
+    ' again, J5 still checked.
+    <Fact>
+    Public Sub DesignAlertManagerShowsAllValvesAgain()
+        BuildChainModel()
+        Dim Listed As New List(Of String)
+        InValveDAManager(Sub(f)
+                             Dim Numbers = Function(Items As IEnumerable) String.Join(" ", Items.Cast(Of Object).Select(Function(i) f.LST_ShowPipesJcts.GetItemText(i).Split(CChar(vbTab))(0)))
+                             f.BTN_CreateDesignAlert.PerformClick()
+                             f.CMB_DAObjectType.SelectedIndex = f.CMB_DAObjectType.FindStringExact("Valves")
+                             f.LST_ShowPipesJcts.SetItemChecked(1, True)
+                             f.OPT_DisplayPipes_Selected.Checked = True
+                             Listed.Add(Numbers(f.LST_ShowPipesJcts.Items))
+                             f.OPT_DisplayPipes_All.Checked = True
+                             Listed.Add(Numbers(f.LST_ShowPipesJcts.Items))
+                             Listed.Add(Numbers(f.LST_ShowPipesJcts.CheckedItems))
+                             f.BTN_CancelEdit.PerformClick()
+                             f.BTN_Cancel.PerformClick()
+                         End Sub, False)
+        Assert.Equal({"5", "3 5", "5"}, Listed)
     End Sub
 
 End Class
