@@ -46,6 +46,22 @@ Public Class OutputSummaryTests
         OpenSpecWindow()
     End Sub
 
+    ''' <summary>
+    ''' The Design Alert Manager opened from the Design Alerts tab of the valve J3's window, Act
+    ''' answering it; then the window's OK, with the first alert checked when CheckFirst.
+    ''' </summary>
+    Private Shared Sub InValveDAManager(ByVal Act As Action(Of DesignAlertMgrFrm), ByVal CheckFirst As Boolean)
+        Dialogs.Answer(Of ValveForm)(Sub(f)
+                                         f.TAB_Specs.SelectedTab = f.TAB_DesignAlerts
+                                         f.BTN_DAManager.PerformClick()
+                                         If CheckFirst Then f.LST_DesignAlerts.SetItemChecked(0, True)
+                                         f.BTN_OK.PerformClick()
+                                     End Sub)
+        Dialogs.Answer(Of DesignAlertMgrFrm)(Act)
+        FORMWorkspace.WorkspaceJctIndex = JctIndexFromTag(3)
+        OpenSpecWindow()
+    End Sub
+
     ''' <summary>Every junction defined and the checklist updated, as the windows' OK buttons leave them.</summary>
     Private Shared Sub ModelDefined()
         For j As Integer = 1 To MaxJctIndex
@@ -218,25 +234,17 @@ Public Class OutputSummaryTests
     Public Sub ValveAlertFromTheValveWindowMarksTheValveSummary()
         BuildChainModel()
         Dim Listed As New List(Of String)
-        Dialogs.Answer(Of ValveForm)(Sub(f)
-                                         f.TAB_Specs.SelectedTab = f.TAB_DesignAlerts
-                                         f.BTN_DAManager.PerformClick()
-                                         f.LST_DesignAlerts.SetItemChecked(0, True)
-                                         f.BTN_OK.PerformClick()
-                                     End Sub)
-        Dialogs.Answer(Of DesignAlertMgrFrm)(Sub(f)
-                                                 f.BTN_CreateDesignAlert.PerformClick()
-                                                 f.TXT_DAName.Text = "Max K"
-                                                 f.CMB_DAObjectType.SelectedIndex = f.CMB_DAObjectType.FindStringExact("Valves")
-                                                 Listed.AddRange(f.LST_ShowPipesJcts.Items.Cast(Of Object).Select(Function(i) f.LST_ShowPipesJcts.GetItemText(i)))
-                                                 f.CMB_AvailableDA.SelectedIndex = f.CMB_AvailableDA.AFTListGetIndex(valvesumOutputEnum.valvesumK)
-                                                 f.TXT_DAValue.Text = "1"
-                                                 f.BTN_AddDA.PerformClick()
-                                                 f.BTN_UpdateAddDA.PerformClick()
-                                                 f.BTN_OK.PerformClick()
-                                             End Sub)
-        FORMWorkspace.WorkspaceJctIndex = JctIndexFromTag(3)
-        OpenSpecWindow()
+        InValveDAManager(Sub(f)
+                             f.BTN_CreateDesignAlert.PerformClick()
+                             f.TXT_DAName.Text = "Max K"
+                             f.CMB_DAObjectType.SelectedIndex = f.CMB_DAObjectType.FindStringExact("Valves")
+                             Listed.AddRange(f.LST_ShowPipesJcts.Items.Cast(Of Object).Select(Function(i) f.LST_ShowPipesJcts.GetItemText(i)))
+                             f.CMB_AvailableDA.SelectedIndex = f.CMB_AvailableDA.AFTListGetIndex(valvesumOutputEnum.valvesumK)
+                             f.TXT_DAValue.Text = "1"
+                             f.BTN_AddDA.PerformClick()
+                             f.BTN_UpdateAddDA.PerformClick()
+                             f.BTN_OK.PerformClick()
+                         End Sub, True)
         Assert.Equal({"3", "5"}, Listed.Select(Function(t) t.Split(CChar(vbTab))(0)))
 
         FORMMDI.MNU_AnalysisRun()
@@ -296,6 +304,151 @@ Public Class OutputSummaryTests
         Assert.Empty(Dialogs.Messages)
         Assert.EndsWith("(kPa)", Grid.TextMatrix(0, Col))
         Assert.InRange(CDbl(Grid.TextMatrix(1, Col)), 34.474 - 0.005, 34.474 + 0.005)
+    End Sub
+
+    ''' <summary>In the Output Control's tab TabName ("ot" and the summary's type), the parameters Names added to the columns.</summary>
+    Private Shared Sub PickColumns(ByVal f As OutputPreferenceForm, ByVal TabName As String, ByVal ParamArray Names() As String)
+        f.TBS_OutputType.SelectedTab = f.TBS_OutputType.TabPages(TabName)
+        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.TBS_OutputType, {EventArgs.Empty})
+        f.LST_OutputTypeParameters.ClearSelected()
+        For Each Name As String In Names
+            f.LST_OutputTypeParameters.SetSelected(f.LST_OutputTypeParameters.AFTListGetIndex(Name), True)
+        Next
+        f.BTN_AddOutputParam.PerformClick()
+    End Sub
+
+    ' The chain model run as a time simulation of 1 s in steps of 0.5 s (its boundaries hold, so
+    ' each step is the steady solution; hand values as above), with Fd 0.46 and FL 0.9 entered for
+    ' the valve J3 and open percentage data for the PRV J5 (0 % at Cv 0 and area 0, 100 % at Cv 10
+    ' and 2 inches2). Compressor: ideal power mdot cp T1 (r^(0.4/1.4) - 1) = 0.68007 Btu/s, shaft
+    ' and motor input power (no motor data) 0.68007 / 0.8 = 0.85009 Btu/s, polytropic constant
+    ' 1 / (1 - ln(564.413 / 527.67) / ln(1.20893)) = 1.54988, suction 23.9050 psia static,
+    ' discharge 28.9314 psia stagnation, 100 % speed (no speed for a fixed rise: the curve's).
+    ' Valve J3: Kv = 0.865 Cv = 21.625; equivalent orifice (Cd 0.6) A / (0.6 K^0.5) = 0.0076134
+    ' ft2, 0.098456 ft; FP 1 (valve and pipe of one size); ISA-75.01 Rev = 17300 Fd Q / (nu (Cv
+    ' FL)^0.5) (FL^2 Cv^2 / (890 d^4) + 1)^0.25 with Q 313.44 gpm and nu 8.6342 cSt at 28.870
+    ' psia, 564.413 deg. R (Sutherland): 61714, turbulent, FR 1. PRV: flow area 5.6278 / 10 x 2 =
+    ' 1.12556 inches2 = 0.0078164 ft2. Heat exchanger: T Stag. in 564.413, out 746.461 deg. R,
+    ' drop -182.048 deg. R. Accumulated over 1 s: 0.096412 lbm through the valve and into the tank,
+    ' 0.68007 Btu of ideal work.
+    <Fact>
+    Public Sub SummaryColumnsPickedInTheOutputControlGiveTheHandValues()
+        ' The time simulation module granted, its output parameters offered, as its activation does.
+        XTSEnabled = True
+        SetUpOutputParamObjects()
+        BuildChainModel()
+        SetInWindow(Of ValveForm)(3, Sub(f)
+                                         f.TXT_FD.Text = "0.46"
+                                         f.TXT_FL.Text = "0.9"
+                                         f.BTN_OK.PerformClick()
+                                     End Sub)
+        SetInWindow(Of ControlValveForm)(5, Sub(f)
+                                                For Each Cell As String() In {New String() {"1", "1", "0"}, New String() {"1", "2", "0"}, New String() {"1", "3", "0"}, New String() {"2", "1", "100"}, New String() {"2", "2", "10"}, New String() {"2", "3", "2"}}
+                                                    f.GRD_PctOpen.TextMatrix(CInt(Cell(0)), CInt(Cell(1))) = Cell(2)
+                                                Next
+                                                f.CMB_FlowAreaUnits.Text = "inches2"
+                                                f.BTN_OK.PerformClick()
+                                            End Sub)
+        TransientTests.SetTimes(0.5, 1)
+        Dialogs.Answer(Of OutputPreferenceForm)(Sub(f)
+                                                    PickColumns(f, "ot21", "Power Ideal", "Power Shaft", "Power Motor Input", "Polytropic constant", "Pressure Suction Static", "Pressure Discharge Stagnation", "Power Ideal Accumulated")
+                                                    PickColumns(f, "ot23", "Kv", "Flow Area", "Equivalent Orifice Area", "Equivalent Orifice Diameter", "FP Correction", "FR Correction", "Valve Reynolds Number", "Mass Flow Rate Accumulated")
+                                                    PickColumns(f, "ot22", "Temperature Drop Stagnation", "Temperature Inlet Stagnation", "Temperature Outlet Stagnation")
+                                                    PickColumns(f, "ot26", "Mass Flow Rate Accumulated")
+                                                    f.BTN_OK.PerformClick()
+                                                End Sub)
+        FORMMDI.MNU_AnalysisOutput()
+        OutputData.Digits = 8
+
+        FORMMDI.MNU_AnalysisRun()
+
+        ' (The Output Control's OK leaves an empty time format, whose message is not this test's.)
+        Assert.True(SolverConverged, SolverMessage)
+        Dim Near = Sub(Grid As RENVEVIAGrid, Tag As Integer, Header As String, Hand As Double, Tol As Double) Assert.InRange(Cell(Grid, Tag, Header), Hand - Tol, Hand + Tol)
+        With FORMOutput
+            Dim Pump As RENVEVIAGrid = .GRDLST_Summary(OutputForm.summarygridEnum.summarygridPump)
+            Dim Valve As RENVEVIAGrid = .GRDLST_Summary(OutputForm.summarygridEnum.summarygridValve)
+            Dim Hex As RENVEVIAGrid = .GRDLST_Summary(OutputForm.summarygridEnum.summarygridHex)
+            ' Powers in hp (0.706787 Btu/s), work in kW-hr (3412.14 Btu).
+            Near(Pump, 2, "Ideal Power", 0.68007 / 0.706787, 0.002)
+            Near(Pump, 2, "Shaft Power", 0.85009 / 0.706787, 0.002)
+            Near(Pump, 2, "Motor Input Power", 0.85009 / 0.706787, 0.002)
+            Near(Pump, 2, "Ideal Power Acc.", 0.68007 / 3412.14, 0.0000004)
+            Near(Pump, 2, "Poly Constant", 1.54988, 0.0001)
+            Near(Pump, 2, "P Static Suction", 23.905, 0.001)
+            Near(Pump, 2, "P Stag. Disc.", 28.9314, 0.001)
+            Near(Pump, 2, "Speed", 100, 0.001)
+            Near(Valve, 3, "Kv", 25 * 0.865, 0.002)
+            Near(Valve, 3, "Eq. Orifice Area", 0.0076134, 0.000001)
+            Near(Valve, 3, "Eq. Orifice Diameter", 0.098456 * 12, 0.0002)
+            Near(Valve, 3, "FP", 1, 0.000001)
+            Near(Valve, 3, "FR", 1, 0.000001)
+            Near(Valve, 3, "Re Valve", 61714, 150)
+            Near(Valve, 3, "Mass Flow Acc.", 0.096412, 0.0001)
+            Near(Valve, 5, "Flow Area", 0.0078164, 0.000005)
+            Near(Hex, 4, "dT Stag.", -182.048, 0.1)
+            Near(Hex, 4, "T Stag. Inlet", 564.413 - 459.67, 0.01)
+            Near(Hex, 4, "T Stag. Outlet", 746.461 - 459.67, 0.1)
+            Near(.GRDLST_Summary(OutputForm.summarygridEnum.summarygridTank), 6, "Mass Flow Acc.", 0.096412, 0.0001)
+        End With
+    End Sub
+
+    ' Air at 68 deg. F from J1 through pipe 1 (0.1 ft, 50 ft), a pressure reducing valve J2 (19
+    ' psia) and pipe 2 to J3 at 14.7 psia; J1's table falls from 30 psia at 0 s to 16 psia at 1 s
+    ' (steps of 0.5 s). At 0 s the valve has 30 psia upstream and holds its 19 psia (open); at 1 s
+    ' its inlet is below 16 psia, under its set pressure, so it has failed open. The valve summary
+    ' at each step shows that step's state.
+    <Fact>
+    Public Sub ValveStateOfTheStepShown()
+        XTSEnabled = True
+        BuildLine({JunctionTypeEnum.PRESSURE_KNOWN, JunctionTypeEnum.CONTROL_VALVE, JunctionTypeEnum.PRESSURE_KNOWN}, {50, 50}, 0.1)
+        JctObj(JctIndexFromTag(3)).JPresKnown.Pressure = 14.7
+        With JctObj(JctIndexFromTag(2)).JControlValve
+            .ValveType = 0 : .ControlType = 1 : .ControlValue = 19 : .ControlUnits = "psia" : .Stagnation = 0 : .LossType = -1
+        End With
+        ' J1's pressure and its table in seconds and psia, entered in its window.
+        SetInWindow(Of PressureJctForm)(1, Sub(f)
+                                               f.TXT_Pressure.Text = "30"
+                                               f.OPT_StartTransient_Time.Checked = True
+                                               For Each Cell As String() In {New String() {"1", "1", "0"}, New String() {"1", "2", "30"}, New String() {"2", "1", "1"}, New String() {"2", "2", "16"}}
+                                                   f.GRD_TransientData_FirstTransient.TextMatrix(CInt(Cell(0)), CInt(Cell(1))) = Cell(2)
+                                               Next
+                                               f.BTN_OK.PerformClick()
+                                           End Sub)
+        ModelDefined()
+        TransientTests.SetTimes(0.5, 1)
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.Empty(Dialogs.Messages)
+        Dim Grid As RENVEVIAGrid = FORMOutput.GRDLST_Summary(OutputForm.summarygridEnum.summarygridValve)
+        Dim State = Function() Grid.TextMatrix(1, Enumerable.Range(1, Grid.Cols - 1).First(Function(c) Grid.TextMatrix(0, c) = "Valve State"))
+        Assert.Equal("Failed Open", State())
+        FORMOutput.SLD_TimeStep.Value = 0
+        Assert.Equal("Open", State())
+    End Sub
+
+    ' The chain model's valve window opens the Design Alert Manager; a Valves alert there lists
+    ' the valve J3 and the PRV J5. With J5 checked, Selected shows J5 alone, and All lists both
+    ' again, J5 still checked.
+    <Fact>
+    Public Sub DesignAlertManagerShowsAllValvesAgain()
+        BuildChainModel()
+        Dim Listed As New List(Of String)
+        InValveDAManager(Sub(f)
+                             Dim Numbers = Function(Items As IEnumerable) String.Join(" ", Items.Cast(Of Object).Select(Function(i) f.LST_ShowPipesJcts.GetItemText(i).Split(CChar(vbTab))(0)))
+                             f.BTN_CreateDesignAlert.PerformClick()
+                             f.CMB_DAObjectType.SelectedIndex = f.CMB_DAObjectType.FindStringExact("Valves")
+                             f.LST_ShowPipesJcts.SetItemChecked(1, True)
+                             f.OPT_DisplayPipes_Selected.Checked = True
+                             Listed.Add(Numbers(f.LST_ShowPipesJcts.Items))
+                             f.OPT_DisplayPipes_All.Checked = True
+                             Listed.Add(Numbers(f.LST_ShowPipesJcts.Items))
+                             Listed.Add(Numbers(f.LST_ShowPipesJcts.CheckedItems))
+                             f.BTN_CancelEdit.PerformClick()
+                             f.BTN_Cancel.PerformClick()
+                         End Sub, False)
+        Assert.Equal({"5", "3 5", "5"}, Listed)
     End Sub
 
 End Class
