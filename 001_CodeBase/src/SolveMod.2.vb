@@ -503,7 +503,7 @@ Partial Module SolveMod
                     Case hexsumOutputEnum.hexsumTIn : V = JctValue(j, JctOutputParameters.OUT_JCT_T_IN, Kind)
                     Case hexsumOutputEnum.hexsumTOut : V = JctValue(j, JctOutputParameters.OUT_JCT_T_OUT, Kind)
                     Case hexsumOutputEnum.hexsumDTLoss : V = JctResults(j).TStaticIn - JctResults(j).TStaticOut : Kind = ValueKindEnum.kTempDiff
-                    Case hexsumOutputEnum.hexsumDToLoss : V = -JctValue(j, JctOutputParameters.OUT_JCT_DTO, Kind)
+                    Case hexsumOutputEnum.hexsumDToLoss : V = JctValue(j, JctOutputParameters.OUT_JCT_DTO, Kind)
                     Case hexsumOutputEnum.hexsumToIn : V = JctValue(j, JctOutputParameters.OUT_JCT_TO_IN, Kind)
                     Case hexsumOutputEnum.hexsumToOut : V = JctValue(j, JctOutputParameters.OUT_JCT_TO_OUT, Kind)
                     Case hexsumOutputEnum.hexsumMassFlowAcc : V = SummaryAccValue(j, ParamID) : Kind = ValueKindEnum.kMass
