@@ -1065,6 +1065,7 @@ Module SolveMod
                         Case Else
                             K = .JCheckValve.LossValue(diaChangeEnum.diaSolver)
                     End Select
+                    IsLaw = (.JCheckValve.LossType = 3)
                 Case JunctionTypeEnum.CONTROL_VALVE
                     K = .JControlValve.FullyOpenK(j, 0)
                 Case JunctionTypeEnum.AREA_CHANGE

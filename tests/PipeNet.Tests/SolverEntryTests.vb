@@ -460,4 +460,23 @@ Public Class SolverEntryTests
         Assert.InRange(PipeResults(1).Mdot, 0.051021 * 0.999, 0.051021 * 1.001)
     End Sub
 
+    ' Check valve J2 with a resistance curve dP = mdot + 20 mdot^2 (psid, lbm/sec), fitted in its
+    ' curve window to the points (0, 0), (0.1, 0.3), (0.2, 1.0). Hand: mdot = 0.118162 lbm/s (Re
+    ' 123470, f 0.01722), J2 17.7618 -> 17.3644 psia, drop 0.3974 psid (no loss: 0.12328).
+    <Fact>
+    Public Sub CheckValveResistanceCurveTakesItsDrop()
+        Dim j As Integer = SolverTests.BuildJunctionModel(JunctionTypeEnum.CHECK_VALVE, 1)
+        SetCurveInWindow(Of CheckValveForm)(j, Sub(f)
+                                                   f.OPT_Loss_ResistanceCurve.Checked = True
+                                                   f.BTN_Constants.PerformClick()
+                                                   f.BTN_OK.PerformClick()
+                                               End Sub, {New String() {"0", "0"}, New String() {"0.1", "0.3"}, New String() {"0.2", "1.0"}})
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(PipeResults(1).Mdot, 0.118162 * 0.999, 0.118162 * 1.001)
+        Assert.InRange(JctResults(j).PStagIn - JctResults(j).PStagOut, 0.3974 - 0.001, 0.3974 + 0.001)
+    End Sub
+
 End Class
