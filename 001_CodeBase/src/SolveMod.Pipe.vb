@@ -44,7 +44,9 @@ Partial Module SolveMod
         Dim G As Double 'mdot / A, lbm/sec-ft2
         Dim D As Double 'ft
         Dim KDL As Double 'its fittings' K D / L, spread along it
-        Dim GDz As Double 'g/gc dz/dx, lbf/lbm
+        Dim GDz As Double 'g/gc dz/dx, lbf/lbm, the pipe's mean (PipeBodyForce / L)
+        Dim GDzX As Double 'its change along the pipe, per ft, about its mean at the middle, XMid (a rotation's)
+        Dim XMid As Double 'ft
         Dim QConst As Double 'heat into the gas besides the ambient's, Btu/sec per ft
         Dim UA As Double 'conductance to the ambient, Btu/sec-R per ft
         Dim TAmb As Double 'deg. R
@@ -127,7 +129,8 @@ Partial Module SolveMod
             D = .IDFeet(diaChangeEnum.diaSolverReduced)
             A = .Area(diaChangeEnum.diaSolverReduced)
             L = .LengthTotalFeet
-            C.GDz = G / GC * (.PipeElevationFeet(2) - .PipeElevationFeet(1)) / L * If(Reverse, -1, 1)
+            C.GDz = PipeBodyForce(p, C.GDzX) / L * If(Reverse, -1, 1)
+            C.XMid = L / 2
         End With
         If D <= 0 Or A <= 0 Or L <= 0 Or Mdot <= 0 Then Return False
         K = If(PipeElem(p) > 0, ElemK(PipeElem(p)), 0)
@@ -181,7 +184,7 @@ Partial Module SolveMod
                     H = If(C.Iso, C.TIso, T0 / (1 + (C.Gamma - 1) / 2 * M2))
                     Call PipeHeat(p, Mdot, T0, H, Pst, PipeFf(p, Mdot, H, Pst), C, S, 0, False)
                 End If
-                Call MarchSlopes(C, M2, T0, N0, NT, Den)
+                Call MarchSlopes(C, X, M2, T0, N0, NT, Den)
                 If Den <= 0 Then Return False
                 H = XLim - X
                 X1 = X : M21 = M2 : T01 = T0
@@ -291,6 +294,24 @@ Partial Module SolveMod
         Return M
     End Function
 
+    ''' <summary>
+    ''' Work of the body force against the gas along pipe p from its end 1 to its end 2, ft-lbf/lbm:
+    ''' (g/gc) (z2 - z1) with the System Properties' gravity; with its rotational acceleration (the
+    ''' elevations the radii r from the rotation centerline, rotation rpm in its gravity entry,
+    ''' gravity ignored) that of the centrifugal field, whose pressure gradient is rho omega^2 r dr,
+    ''' -omega^2 (r2^2 - r1^2) / (2 gc). Change is the change per ft along the pipe of its gradient
+    ''' (-omega^2 / gc ((r2 - r1) / L)^2, r linear along the pipe; 0 with gravity).
+    ''' </summary>
+    Private Function PipeBodyForce(ByVal p As Integer, Optional ByRef Change As Double = 0) As Double
+        Dim W2 As Double = (SystemData.Gravity * Math.PI / 30) ^ 2
+        With PipeObj(p)
+            Change = 0
+            If SystemData.AccelerationSource <> 1 Then Return G / GC * (.PipeElevationFeet(2) - .PipeElevationFeet(1))
+            Change = -W2 / GC * ((.PipeElevationFeet(2) - .PipeElevationFeet(1)) / .LengthTotalFeet) ^ 2
+            Return -W2 * (.PipeElevationFeet(2) ^ 2 - .PipeElevationFeet(1) ^ 2) / (2 * GC)
+        End With
+    End Function
+
     ''' <summary>Fanno's f L*/D at M^2 = M2 for the ratio of specific heats K.</summary>
     Private Function Fanno(ByVal M2 As Double, ByVal K As Double) As Double
         Return (1 - M2) / (K * M2) + (K + 1) / (2 * K) * Math.Log((K + 1) * M2 / (2 + (K - 1) * M2))
@@ -307,20 +328,21 @@ Partial Module SolveMod
     End Function
 
     ''' <summary>
-    ''' Slopes of the march at (M2 = M^2, T0): d/dx of (M^2, T0) is (N0, NT) / Den and d/d(M^2) of
-    ''' (x, T0) is (Den, NT) / N0. With friction and weight F = k M^2/2 (f + K D/L)/D + g/gc dz/dx /
-    ''' (Z R T), f at the point's static state (PipeFf),
+    ''' Slopes of the march at X (ft from the inlet), (M2 = M^2, T0): d/dx of (M^2, T0) is (N0, NT) /
+    ''' Den and d/d(M^2) of (x, T0) is (Den, NT) / N0. With friction and weight F = k M^2/2 (f + K
+    ''' D/L)/D + g/gc dz/dx / (Z R T), g/gc dz/dx the body force's at X (GDz, GDzX), f at the
+    ''' point's static state (PipeFf),
     ''' and heat H = dT0/dx / T0, dT0/dx = (QConst + UA (TAmb - T0)) / (mdot cp) (Shapiro's
     ''' influence coefficients, psi = 1 + (k - 1)/2 M^2):
     '''   dM^2/dx = M^2 psi ((1 + k M^2) H + 2 F) / (1 - M^2);
     ''' in isothermal flow dM^2/dx = 2 M^2 F / (1 - k M^2) and dT0/dx = (k - 1) M^2 T0 F / (psi (1 -
     ''' k M^2)). Den is 0 at the sonic point. The pressure follows from the flow (MarchP).
     ''' </summary>
-    Private Sub MarchSlopes(ByRef C As MarchStepInfo, ByVal M2 As Double, ByVal T0 As Double, ByRef N0 As Double, ByRef NT As Double, ByRef Den As Double)
+    Private Sub MarchSlopes(ByRef C As MarchStepInfo, ByVal X As Double, ByVal M2 As Double, ByVal T0 As Double, ByRef N0 As Double, ByRef NT As Double, ByRef Den As Double)
         Dim K As Double = C.Gamma
         Dim Psi As Double = 1 + (K - 1) / 2 * M2
         Dim T As Double = If(C.Iso, C.TIso, T0 / Psi)
-        Dim F As Double = K * M2 / 2 * (PipeFf(C.Pipe, C.Mdot, T, MarchP(C, M2, T0)) + C.KDL) / C.D + C.GDz / (C.Rz * T)
+        Dim F As Double = K * M2 / 2 * (PipeFf(C.Pipe, C.Mdot, T, MarchP(C, M2, T0)) + C.KDL) / C.D + (C.GDz + C.GDzX * (X - C.XMid)) / (C.Rz * T)
         Dim H As Double = (C.QConst + C.UA * (C.TAmb - T0)) / C.MCp / T0
 
         If C.Iso Then
@@ -356,7 +378,7 @@ Partial Module SolveMod
             For i As Integer = 0 To 2
                 Y(i) = Y0(i) + If(Stage = 1, 0, If(Stage = 4, H, H / 2)) * Sl(i)
             Next i
-            Call MarchSlopes(C, Y(1), Y(2), N0, NT, Den)
+            Call MarchSlopes(C, Y(0), Y(1), Y(2), N0, NT, Den)
             If InMach Then
                 If N0 <= 0 Or Den < 0 Then Return False
                 Sl = {Den / N0, 1, NT / N0}

@@ -248,7 +248,8 @@ Module SolveMod
         End If
 
         Try
-            'the System Properties' gravitational acceleration (in g's)
+            'the System Properties' gravitational acceleration (in g's); with its rotational acceleration the
+            'body force is the rotation's (PipeBodyForce) and G only converts heads
             G = CSng(GC * If(SystemData.AccelerationSource = 0 And SystemData.Gravity > 0, SystemData.Gravity, 1))
             'the fluid's standard and normal densities, for the flows the junctions give in standard or normal volume units
             Call SetupFluidModel(True)
@@ -1310,7 +1311,8 @@ Module SolveMod
     ''' pressures Pa and Pb (psia). A pipe passes the flow of the Solution Control's pipe law
     ''' (PipeFlow) from its upstream end, the end whose pressure is above the other's and the
     ''' weight of the gas between them (Pa^2 - Pb^2 - 2 Pm rho (g/gc) dz, rho at the mean pressure
-    ''' Pm, g the System Properties' gravity). A junction loss uses
+    ''' Pm, g the System Properties' gravity; with its rotation the body force of PipeBodyForce in
+    ''' place of (g/gc) dz). A junction loss uses
     ''' dP = K G^2 / (2 rho_up gc), or its pressure drop law (LawFlow); a pump gives its flow by
     ''' PumpFlow, a control valve by ControlValveFlow and a relief valve by ReliefValveFlow from
     ''' the flow of its fully open loss (a steep line when it has none); a check valve passes no
@@ -1318,7 +1320,7 @@ Module SolveMod
     ''' passes at most the sonic flow of its CdA (ChokedJctFlow).
     ''' </summary>
     Private Function ElementFlow(ByVal e As Integer, ByVal Pa As Double, ByVal Pb As Double, ByRef Ff As Double) As Double
-        Dim PaF, PbF, PmF, S, Tup, Mdot, D, A, Dz, RhoUp As Double
+        Dim PaF, PbF, PmF, S, Tup, Mdot, D, A, RhoUp As Double
         Dim Sgn As Double
 
         A = ElemArea(e)
@@ -1352,7 +1354,6 @@ Module SolveMod
 
         With PipeObj(ElemObj(e))
             D = .IDFeet(diaChangeEnum.diaSolverReduced)
-            Dz = .PipeElevationFeet(2) - .PipeElevationFeet(1)
         End With
         If D <= 0 Then Return 0
 
@@ -1362,7 +1363,7 @@ Module SolveMod
         Else
             Tup = NodeT(ElemTo(e))
         End If
-        S = PaF * PaF - PbF * PbF - 2 * PmF * Dz * FluidDensity(PmF / 144, Tup) * G / GC
+        S = PaF * PaF - PbF * PbF - 2 * PmF * FluidDensity(PmF / 144, Tup) * PipeBodyForce(ElemObj(e))
         Sgn = Math.Sign(S)
         If Sgn = 0 Then
             Return 0
@@ -2320,9 +2321,8 @@ Module SolveMod
                 If .Mdot = 0 Then .Ff = 0
                 'split of the stagnation pressure drop
                 Dim RhoAvg As Double = (.Rho1 + .Rho2) / 2
-                Dim Dz As Double = PipeObj(p).PipeElevationFeet(2) - PipeObj(p).PipeElevationFeet(1)
                 Dim VAvg As Double = (.Vel1 + .Vel2) / 2
-                .DPGravity = RhoAvg * Dz * (G / GC) / 144
+                .DPGravity = RhoAvg * PipeBodyForce(p) / 144
                 If D > 0 Then .DPFriction = Math.Sign(.Mdot) * .Ff * PipeObj(p).LengthTotalFeet / D * RhoAvg * VAvg * VAvg / (2 * GC) / 144
                 .DPFittings = Math.Sign(.Mdot) * .KFittings * RhoAvg * VAvg * VAvg / (2 * GC) / 144
             End With

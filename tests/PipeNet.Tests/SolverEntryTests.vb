@@ -479,4 +479,35 @@ Public Class SolverEntryTests
         Assert.InRange(JctResults(j).PStagIn - JctResults(j).PStagOut, 0.3974 - 0.001, 0.3974 + 0.001)
     End Sub
 
+    ' J1 20 psia at the rotation centerline, J2 14.7 psia 3 ft from it (its elevation, the radius),
+    ' 10 ft of 0.05 ft pipe (A = 0.0019635 ft2), a rotation of 1200 rpm (125.66 rad/s) in System
+    ' Properties, by the default Length March with Mach Number Limits: adiabatic flow with friction
+    ' and the centrifugal field, dp = -(G^2/gc) dv - f G^2 v/(2 D gc) dx + omega^2 r dr/(v gc), v =
+    ' Z R T/p, cp dT = -G^2 v dv/gc, integrated along the pipe (RK4, 2000 steps). Hand: mdot =
+    ' 0.072104 lbm/s (M 0.3413 -> 0.5026, f 0.01655 at Re 150390; without the rotation 0.065449).
+    <Fact>
+    Public Sub SystemRotationAddsTheCentrifugalRise()
+        BuildTwoPressureModel(20, 68, 10, 0.05)
+        SolverTests.SetInWindow(Of PressureJctForm)(JctIndexFromTag(2), Sub(f)
+                                                                          f.TXT_Elevation.Text = "3"
+                                                                          Change_ComboBox_ListIndex(f.CMB_ElevationUnits, "feet", False, False, False)
+                                                                          f.BTN_OK.PerformClick()
+                                                                      End Sub)
+        SetSystemProperties(Sub(f)
+                                f.OPT_AccerelerationType_Rotational.Checked = True
+                                f.TXT_Gravity.Text = "1200"
+                                f.BTN_OK.PerformClick()
+                            End Sub)
+        Dialogs.Answer(Of SolutionControlForm)(Sub(f)
+                                                   f.OPT_SolutionMethod_LengthMachLimits.Checked = True
+                                                   f.BTN_OK.PerformClick()
+                                               End Sub)
+        FORMMDI.MNU_AnalysisSolution()
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(PipeResults(1).Mdot, 0.072104 * 0.999, 0.072104 * 1.001)
+    End Sub
+
 End Class
