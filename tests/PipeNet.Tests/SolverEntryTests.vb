@@ -483,8 +483,9 @@ Public Class SolverEntryTests
     ' 10 ft of 0.05 ft pipe (A = 0.0019635 ft2), a rotation of 1200 rpm (125.66 rad/s) in System
     ' Properties, by the default Length March with Mach Number Limits: adiabatic flow with friction
     ' and the centrifugal field, dp = -(G^2/gc) dv - f G^2 v/(2 D gc) dx + omega^2 r dr/(v gc), v =
-    ' Z R T/p, cp dT = -G^2 v dv/gc, integrated along the pipe (RK4, 2000 steps). Hand: mdot =
-    ' 0.072104 lbm/s (M 0.3413 -> 0.5026, f 0.01655 at Re 150390; without the rotation 0.065449).
+    ' Z R T/p, cp dT = -G^2 v dv/gc, integrated along the pipe (RK4, 2000 steps) between the
+    ' stagnation pressures. Hand: mdot = 0.072104 lbm/s (M 0.3413 -> 0.5026, f 0.01655 at Re
+    ' 150390; without the rotation 0.065449).
     <Fact>
     Public Sub SystemRotationAddsTheCentrifugalRise()
         BuildTwoPressureModel(20, 68, 10, 0.05)
@@ -498,15 +499,9 @@ Public Class SolverEntryTests
                                 f.TXT_Gravity.Text = "1200"
                                 f.BTN_OK.PerformClick()
                             End Sub)
-        Dialogs.Answer(Of SolutionControlForm)(Sub(f)
-                                                   f.OPT_SolutionMethod_LengthMachLimits.Checked = True
-                                                   f.BTN_OK.PerformClick()
-                                               End Sub)
-        FORMMDI.MNU_AnalysisSolution()
 
-        FORMMDI.MNU_AnalysisRun()
+        SolverTests.RunBy(Function(f) f.OPT_SolutionMethod_LengthMachLimits)
 
-        Assert.True(SolverConverged, SolverMessage)
         Assert.InRange(PipeResults(1).Mdot, 0.072104 * 0.999, 0.072104 * 1.001)
     End Sub
 

@@ -601,7 +601,7 @@ Public Class SolverTests
     End Sub
 
     ' The method Pick(window) chosen in the Solution Control window, then Analysis, Run.
-    Private Shared Sub RunBy(ByVal Pick As Func(Of SolutionControlForm, RadioButton))
+    Friend Shared Sub RunBy(ByVal Pick As Func(Of SolutionControlForm, RadioButton))
         SetSolutionControl(Sub(f)
                                Pick(f).Checked = True
                                f.BTN_OK.PerformClick()
