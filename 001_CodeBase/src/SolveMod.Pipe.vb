@@ -597,6 +597,9 @@ Partial Module SolveMod
                     Units = If(Order(c).OutputDisplayUnits = "None", "", Order(c).OutputDisplayUnits)
                     .set_TextMatrix(0, c, PipeHTOutputParams(Order(c).ParamID).HeaderNoUnits & If(Len(Units) > 0, vbCrLf & "(" & Units & ")", ""))
                     GetPipeHTOutputVars(Values, Order(c).ParamID, Units)
+                    ' In the output number format, on the column's smallest and largest magnitudes.
+                    Dim Low, High As Double
+                    Find_MaxMin_AbsoluteValues_In_Array(PipeOutputOrder.Select(Function(i) Values(i)).ToArray(), .Rows - 1, High, Low)
                     For r As Integer = 1 To .Rows - 1
                         Dim p As Integer = PipeOutputOrder(r)
                         If Order(c).ParamID = PipeHTOutputEnum.pipehtoutName Then
@@ -604,7 +607,7 @@ Partial Module SolveMod
                         ElseIf Values(p) <= GetSpecialOutputFlags(0, True) Then
                             .set_TextMatrix(r, c, GetSpecialOutputText(Values(p)))
                         Else
-                            .set_TextMatrix(r, c, FormatNumber(Values(p), OutputData.Digits, TriState.True, TriState.False, TriState.False))
+                            .set_TextMatrix(r, c, OutputNumberText(Values(p), Low, High))
                         End If
                     Next r
                 Next c

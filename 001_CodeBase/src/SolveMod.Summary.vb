@@ -64,13 +64,18 @@ Partial Module SolveMod
                     Dim Units As String = If(Order(c).OutputDisplayUnits = "None", "", Order(c).OutputDisplayUnits)
                     .set_TextMatrix(0, c + Shift, Param.HeaderNoUnits & If(Len(Units) > 0, vbCrLf & "(" & Units & ")", ""))
                     For s As Integer = 0 To Steps.Length - 1
-                        If Not Param.TextOnlyOutput Then Call GetSummaryOutputVars(Index, NumObjs, Objs, Values, ParamID, Units, Steps(s))
+                        ' In the output number format, on the column's smallest and largest magnitudes.
+                        Dim Low, High As Double
+                        If Not Param.TextOnlyOutput Then
+                            Call GetSummaryOutputVars(Index, NumObjs, Objs, Values, ParamID, Units, Steps(s))
+                            Find_MaxMin_AbsoluteValues_In_Array(Values, NumObjs, High, Low)
+                        End If
                         For i As Integer = 1 To NumObjs
                             Dim Cell As String
                             If Param.TextOnlyOutput Then
                                 Cell = SummaryText(Index, Objs(i), ParamID, Steps(s))
                             ElseIf Values(i) > GetSpecialOutputFlags(0, True) Then
-                                Cell = FormatNumber(Values(i), OutputData.Digits, TriState.True, TriState.False, TriState.False)
+                                Cell = OutputNumberText(Values(i), Low, High)
                             Else
                                 Cell = GetSpecialOutputText(Values(i))
                             End If
@@ -171,9 +176,17 @@ Partial Module SolveMod
     ''' other valve its solved K.
     ''' </summary>
     Private Function ValveOperatingK(ByVal j As Integer) As Double
+        If JctObj(j).JctType = JunctionTypeEnum.CONTROL_VALVE And JctResults(j).MdotThru > 0 Then Return DropK(j)
+        Return JctResults(j).K
+    End Function
+
+    ''' <summary>
+    ''' K of junction j's solved stagnation pressure drop over the dynamic pressure at its inlet,
+    ''' referenced to the area of its loss (JctLossArea); its flow above 0.
+    ''' </summary>
+    Private Function DropK(ByVal j As Integer) As Double
         With JctResults(j)
-            If JctObj(j).JctType = JunctionTypeEnum.CONTROL_VALVE And .MdotThru > 0 Then Return Math.Abs(.PStagIn - .PStagOut) * 144 * 2 * .RhoIn * GC * (JctLossArea(j) / .MdotThru) ^ 2
-            Return .K
+            Return Math.Abs(.PStagIn - .PStagOut) * 144 * 2 * .RhoIn * GC * (JctLossArea(j) / .MdotThru) ^ 2
         End With
     End Function
 

@@ -2414,7 +2414,7 @@ Module SolveMod
                 .MdotNet = MOut - MIn
                 .MdotThru = Math.Max(MIn, MOut)
                 'a loss given as a law of the flow: the K it applied, its drop over the dynamic pressure at its inlet
-                If IsLaw And .MdotThru > 0 Then .K = Math.Abs(.PStagIn - .PStagOut) * 144 * 2 * .RhoIn * GC * (JctLossArea(j) / .MdotThru) ^ 2
+                If IsLaw And .MdotThru > 0 Then .K = DropK(j)
             End With
             If JctObj(j).JctType = JunctionTypeEnum.PUMP Then Call StorePumpResults(j)
             With JctObj(j)
