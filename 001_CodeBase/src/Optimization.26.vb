@@ -119,12 +119,34 @@ Partial Module Optimization
         Return 0
     End Function
 
-    ''' <summary>The mass per foot (lbm/ft) of the pipe's unique pipe (material, size, type), 0 when it has none.</summary>
+    ''' <summary>
+    ''' The mass per foot (lbm/ft) of the pipe's unique pipe (material, size, type), 0 when it has
+    ''' none; a pipe in sizing weighs its candidate sizes about its size (PipeUniquePipes).
+    ''' </summary>
     Private Function PipeUnitMass(ByVal PipeIndex As Integer) As Single
-        Dim UIndex As Integer = PipeObj(PipeIndex).UniquePipeIndex
-        If UIndex < 1 OrElse UIndex > COMPDATA.UniquePipeSet.NumUniquePipes Then Return 0
-        Return COMPDATA.UniquePipeSet.Item(UIndex).LbmMassPerFt
+        Dim UIndex(4) As Integer
+        Dim Weight(4) As Single
+        Dim Mass As Single = 0
+        PipeUniquePipes(PipeIndex, UIndex, Weight)
+        For u As Integer = 1 To 2
+            If UIndex(u) >= 1 And UIndex(u) <= COMPDATA.UniquePipeSet.NumUniquePipes Then Mass = Mass + Weight(u) * COMPDATA.UniquePipeSet.Item(UIndex(u)).LbmMassPerFt
+        Next u
+        Return Mass
     End Function
+
+    ''' <summary>
+    ''' The unique pipes a pipe's cost and mass come from in UIndex(1 to 2), each with its weight:
+    ''' for a pipe in sizing its candidate set's sizes about its size as GetClosestDiscretePipe
+    ''' gives them (its size alone when it is one of them), else its own unique pipe.
+    ''' </summary>
+    Private Sub PipeUniquePipes(ByVal PipeIndex As Integer, ByRef UIndex() As Integer, ByRef Weight() As Single)
+        If PipeObj(PipeIndex).OptimizeFlag >= 3 Then
+            GetClosestDiscretePipe(PipeIndex, Weight(1), Weight(2), UIndex(1), UIndex(2), Weight(3), Weight(4), UIndex(3), UIndex(4))
+        Else
+            UIndex(1) = PipeObj(PipeIndex).UniquePipeIndex
+            Weight(1) = 1
+        End If
+    End Sub
 
     ''' <summary>
     ''' The cost of one type from the cost items of a pipe's unique pipe: items for the pipe itself
@@ -145,12 +167,7 @@ Partial Module Optimization
 
         PipeCost = 0
         FittingCost = 0
-        If PipeObj(PipeIndex).OptimizeFlag >= 3 Then
-            GetClosestDiscretePipe(PipeIndex, Weight(1), Weight(2), UIndex(1), UIndex(2), Weight(3), Weight(4), UIndex(3), UIndex(4))
-        Else
-            UIndex(1) = PipeObj(PipeIndex).UniquePipeIndex
-            Weight(1) = 1
-        End If
+        PipeUniquePipes(PipeIndex, UIndex, Weight)
 
         For u = 1 To 2
             If UIndex(u) < 1 Or UIndex(u) > COMPDATA.UniquePipeSet.NumUniquePipes Or Weight(u) = 0 Then Continue For

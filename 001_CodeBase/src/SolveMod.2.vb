@@ -558,7 +558,12 @@ Partial Module SolveMod
         Return CSng(Rho * Gravity / GC / 144)
     End Function
 
-    ''' <summary>Like GetPipeOutputVars for the one pipe ObjIndex: only Values(ObjIndex) is set.</summary>
+    ''' <summary>
+    ''' Like GetPipeOutputVars for the one pipe ObjIndex (only Values(ObjIndex) is set), for the pipe
+    ''' design requirements read over the whole pipe: ParamID is the requirement's kind (velocity,
+    ''' volumetric flow, Reynolds or Mach number overall), a maximum taking the larger of the inlet
+    ''' and outlet values and a minimum the smaller.
+    ''' </summary>
     Public Sub GetPipeOutputVarsSpecial(ByRef Values() As Double, ByRef ParamID As Integer, ByRef Units As String, ByVal ObjIndex As Integer)
         Dim Kind As ValueKindEnum
         Dim V As Double
@@ -568,7 +573,19 @@ Partial Module SolveMod
             Values(ObjIndex) = 0
             Exit Sub
         End If
-        V = PipeValue(ObjIndex, ParamID, Kind)
+        Dim Inlet As PipeOutputParameters = PipeOutputParameters.OUT_PIPE_MACH_IN
+        Select Case ParamID
+            Case CConstraintManager.pipeconstEnums.CNPIPE_MAX_VEL, CConstraintManager.pipeconstEnums.CNPIPE_MIN_VEL : Inlet = PipeOutputParameters.OUT_PIPE_V_IN
+            Case CConstraintManager.pipeconstEnums.CNPIPE_MAX_VFLOW, CConstraintManager.pipeconstEnums.CNPIPE_MIN_VFLOW : Inlet = PipeOutputParameters.OUT_PIPE_Q_IN
+            Case CConstraintManager.pipeconstEnums.CNPIPE_MAX_REYNOLDS_OVERALL, CConstraintManager.pipeconstEnums.CNPIPE_MIN_REYNOLDS_OVERALL : Inlet = PipeOutputParameters.OUT_PIPE_RN_IN
+        End Select
+        ' The outlet parameter is the one after its inlet's.
+        Dim VIn As Double = PipeValue(ObjIndex, Inlet, Kind)
+        Dim VOut As Double = PipeValue(ObjIndex, Inlet + 1, Kind)
+        Select Case ParamID
+            Case CConstraintManager.pipeconstEnums.CNPIPE_MAX_VEL, CConstraintManager.pipeconstEnums.CNPIPE_MAX_VFLOW, CConstraintManager.pipeconstEnums.CNPIPE_MAX_REYNOLDS_OVERALL, CConstraintManager.pipeconstEnums.CNPIPE_MAX_MACH_OVERALL : V = Math.Max(VIn, VOut)
+            Case Else : V = Math.Min(VIn, VOut)
+        End Select
         Dim PAmb As Single = -1
         If Kind = ValueKindEnum.kPressure Then PAmb = GetPAmbientAt(PressureAmbientLocationEnum.UseElevation, 0, 0, PipeObj(ObjIndex).PipeElevationFeet(1), 0)
         Values(ObjIndex) = ConvertFromSolver(V, Kind, Units, PAmb)

@@ -219,6 +219,100 @@ Public Class JobTests
         Assert.Contains("Total of All Model Costs = 12,500  U.S. Dollars", Lines)
     End Sub
 
+    ''' <summary>
+    ''' Air at 68 deg. F from 14.73 psia (J1) through pipe 1 (4200 ft), a branch (J2) and pipe 2
+    ''' (2400 ft) to 14.7 psia (J3), both steel 4 inch Schedule 40 at the start and sized among the
+    ''' steel 1, 2 and 4 inch Schedule 40 sizes, discrete, for the sizing panel's objective Objective
+    ''' with the design requirement Kind of Limit (Units) on pipe 1. Returns the report's lines.
+    ''' </summary>
+    Private Shared Function SizeSteelLine(ByVal Objective As Func(Of SizingObjectiveUC, RadioButton), ByVal Kind As CConstraintManager.pipeconstEnums, ByVal Limit As Single, ByVal Units As String) As List(Of String)
+        Dim Api As New AFTAPI.AFTAPIService
+        Dim Steel As CPipeMaterial = PipeMaterialList(1)
+        For k As Integer = 1 To 3
+            Assert.Equal("", Api.AFTAPIAddJctByCoords(If(k = 2, JunctionTypeEnum.BRANCH, JunctionTypeEnum.PRESSURE_KNOWN), k, 100 + 200 * (k - 1), 100))
+            If k > 1 Then Assert.Equal("", Api.AFTAPIAddPipe(k - 1, k - 1, k))
+        Next
+        AutoConnectAll(False)
+        For Each Tag As Integer In {1, 3}
+            With JctObj(JctIndexFromTag(Tag))
+                .JPresKnown.Pressure = If(Tag = 1, 14.73!, 14.7!) : .JPresKnown.PressureUnits = "psia" : .JPresKnown.Temperature = 68 : .JPresKnown.TemperatureUnits = "deg. F"
+                .IsJctDefined(False, False)
+            End With
+        Next
+        ReDim PipeSizeRange(1)
+        NumberOfProjectPipeSizeRanges = 1
+        PipeSizeRange(1).Name = "Steel"
+        PipeSizeRange(1).Material = Steel.Name
+        PipeSizeRange(1).NumDiscreteSizes = 3
+        ReDim PipeSizeRange(1).DiscreteSizeList(3)
+        For s As Integer = 1 To 3
+            With PipeSizeRange(1).DiscreteSizeList(s)
+                .MSize = Steel.PipeSize(s).Name : .MType = Steel.PipeSize(s).PipeType(1).Name : .TrueDiameter = Steel.PipeSize(s).PipeType(1).ID / 12
+            End With
+        Next
+        PipeConstraints.ConstraintSet(PipeConstraints.CreateConstraintSet("Limit")).AddConstraintParam(Kind, "", Limit, Units)
+        For p As Integer = 1 To 2
+            With PipeObj(PipeIndexFromTag(p))
+                .Material = Steel.Name : .Size = Steel.PipeSize(3).Name : .MaterialType = Steel.PipeSize(3).PipeType(1).Name
+                .IDUnits = Steel.PipeSize(3).PipeType(1).IDUnits : .ID = Steel.PipeSize(3).PipeType(1).ID
+                .LengthUnits = "feet" : .AddLengthSegment(If(p = 1, 4200, 2400)) : .IsPipeDefined(True)
+                .OptimizeFlag = optlevelEnum.optlevelDiscrete : .PipeSizeRangeName = "Steel"
+                If p = 1 Then .AddConstraint("Limit")
+            End With
+        Next
+        ReDim SystemData.ProjectFluid(1)
+        SystemData.ProjectFluid(1) = New CFluid
+        SystemData.ProjectFluid(1).FluidName = "air"
+        SystemData.NumberOfProjectFluids = 1
+        SolutionData.SolutionMethod = 7
+        SolutionData.IsothermalTemperatureUnits = "None"
+        SetModelStatus(False, True, False)
+        ' Automatic sizing is a licensed module: the test starts behind its check.
+        FORMMDI.APS_ANS_SizingMode = aps_ans_sizingmodeEnum.aps_ans_sizingmodeNetwork
+        Dim PageShown = Function() FORMSizingPanel.SplitContainerControl1.Panel1.Controls(0)
+        FORMMDI.SetActiveForm(FORMSizingPanel)
+        Objective(CType(PageShown(), SizingObjectiveUC)).Checked = True
+        For Page As Integer = 1 To 4
+            FORMSizingPanel.BTN_ButtonPanelRight.PerformClick()
+        Next
+        CType(PageShown(), SizingMethodUC).OPT_Optimize_Discrete.Checked = True
+        FORMMDI.MNU_AnalysisRun()
+        Assert.Empty(Dialogs.Messages)
+        Return FORMOutput.LST_GeneralOutput.Items.Cast(Of Object).Select(Function(o) o.ToString()).ToList()
+    End Function
+
+    ' A minimum velocity of 0.5 ft/s in pipe 1, sized for the least flow volume. Hand, laminar
+    ' isothermal flow in each pipe, p1^2 - p2^2 = 64 mu mdot R T L / (A D^2), in series (mu =
+    ' 1.8169E-5 Pa-s, the internal database's air at 293.15 K, R = 287.0 J/kg-K; ID 1.049, 2.067
+    ' and 4.026 in): 1 inch and 1 inch hold the least, 39.61 ft3, but carry 1.861E-4 lbm/s at 0.412
+    ' ft/s in pipe 1; 1 inch and 2 inch carry 2.818E-4 lbm/s at 0.623 ft/s in pipe 1 (0.624 at
+    ' its outlet, Re 336) and hold 25.21 + 55.93 = 81.13 ft3, less than every other pair (2 and 1
+    ' inch 112.28 ft3).
+    <Fact>
+    Public Sub SizingForAMinimumVelocityReadsThePipesVelocity()
+        Dim Lines As List(Of String) = SizeSteelLine(Function(o) o.OPT_Obj_FlowVolume, CConstraintManager.pipeconstEnums.CNPIPE_MIN_VEL, 0.5, "feet/sec")
+        Assert.Equal(1.049 / 12, PipeObj(1).IDFeet(diaChangeEnum.diaSolver), 3)
+        Assert.Equal(2.067 / 12, PipeObj(2).IDFeet(diaChangeEnum.diaSolver), 3)
+        Assert.InRange(PipeResults(1).Vel1, 0.62, 0.627)
+        Assert.Contains("Total Cost Of Items In Sizing = 81.13  feet3", Lines)
+    End Sub
+
+    ' At most 2E-4 psi/100 ft of stagnation pressure gradient in pipe 1, sized for the least pipe
+    ' weight. Hand (the flow law above): pipe 1 of 1 inch takes 4.5E-4 psi/100 ft or more, 2 and 2
+    ' inch 4.5E-4, 2 and 4 inch 6.9E-4; 2 and 1 inch 7.4E-5. Steel at 7850 kg/m3 = 490.06 lbm/ft3
+    ' (the internal database's) over the wall area pi/4 (OD^2 - ID^2): 1 inch 0.49388 in2, 1.6808
+    ' lbm/ft; 2 inch 1.07452 in2, 3.6568 lbm/ft; 4 inch 3.17415 in2, 10.8019 lbm/ft. The starting 4
+    ' and 4 inch weigh 6600 x 10.8019 = 71,292 lbm, 2 and 1 inch 4200 x 3.6568 + 2400 x 1.6808 =
+    ' 19,393 lbm, the lightest that meets the requirement.
+    <Fact>
+    Public Sub SizingForTheLeastPipeWeightWeighsTheSteel()
+        Dim Lines As List(Of String) = SizeSteelLine(Function(o) o.OPT_Obj_PipeWeight, CConstraintManager.pipeconstEnums.CNPIPE_MAX_PGRAD, 0.0002, "psi/100 ft")
+        Assert.Equal(2.067 / 12, PipeObj(1).IDFeet(diaChangeEnum.diaSolver), 3)
+        Assert.Equal(1.049 / 12, PipeObj(2).IDFeet(diaChangeEnum.diaSolver), 3)
+        Assert.Contains("Total Cost Of Items In Sizing (Initial Design) = 71,292  lbm", Lines)
+        Assert.Contains("Total Cost Of Items In Sizing = 19,393  lbm", Lines)
+    End Sub
+
     <Fact>
     Public Sub DiscreteSizingRunStepsUpToTheCandidateThatCarriesTheFlow()
         BuildTwoPressureModel()
