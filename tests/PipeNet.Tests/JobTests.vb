@@ -786,6 +786,8 @@ Public Class JobTests
         ' The sample model ships beside the program.
         Dialogs.AnswerFile(IO.Path.Combine(IO.Path.GetDirectoryName(GetType(MDI_Form).Assembly.Location), "Sample.aro"))
         FORMMDI.MNU_FileOpenProject()
+        ' Its air is the internal database's: no fluid library is asked for.
+        Assert.Empty(Dialogs.Messages)
         Assert.Equal(3, MaxJctIndex)
         Assert.Equal(2, MaxPipeIndex)
         FORMMDI.MNU_AnalysisRun()
