@@ -67,7 +67,7 @@ Partial Class CPipe
                                 If .Parameter = GlobalMod.ColumnEnum.Pipe_Pressure_Stag Then
                                     DesignAlertExists = True
                                     ' The value comes back in psia whatever units the alert was
-                                    ' entered in. The other cases likewise give lbm/s, deg. F, cfs
+                                    ' entered in. The other cases likewise give lbm/s, deg. R, cfs
                                     ' and ft/s.
                                     DesignAlertValue = UNITS.ConvertPressure(.Value, .Units, "psia", -1.0#)
                                     ' This Exit For leaves only the parameter loop. The check
@@ -90,7 +90,7 @@ Partial Class CPipe
                             Case GlobalMod.GraphProfileEnum.GraphProfileTemperatureStatic
                                 If .Parameter = GlobalMod.ColumnEnum.Pipe_Temperature_Static Then
                                     DesignAlertExists = True
-                                    DesignAlertValue = UNITS.ConvertTemperature(.Value, .Units, "deg. F")
+                                    DesignAlertValue = UNITS.ConvertTemperature(.Value, .Units, "deg. R")
                                     Exit For
                                 End If
                             Case GlobalMod.GraphProfileEnum.GraphProfileVolumetricFlowrate

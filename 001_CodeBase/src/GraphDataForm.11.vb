@@ -56,7 +56,10 @@ Partial Friend Class GraphDataForm
     End Sub
     Private Sub UpdateControlValveListBox()
         Dim idx As Integer
+        Dim WasLoading As Boolean = LoadFlag
 
+        ' While the list is rebuilt its SelectedIndexChanged does not validate the form again.
+        LoadFlag = True
         With chklst_PvSControlValves
             .BindStart()
             For idx = 1 To NumCVsThatControl
@@ -70,6 +73,7 @@ Partial Friend Class GraphDataForm
             .SelectedItems.Clear()
             .SelectedIndex = -1
         End With
+        LoadFlag = WasLoading
 
         If chklst_PvSControlValves.Items.Count = 0 Then
             pnl_PVSControlValves.Enabled = False

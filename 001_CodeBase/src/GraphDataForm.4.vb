@@ -368,6 +368,7 @@ EndCombo:
 
     Private Sub LST_ControlValves_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles chklst_PvSControlValves.SelectedIndexChanged
         ' Any selection change marks the set as changed and revalidates the form.
+        If LoadFlag = True Then Exit Sub
         DirtySet = True
         ValidateMe()
 

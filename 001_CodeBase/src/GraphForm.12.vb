@@ -224,6 +224,8 @@ Partial Class GraphForm
                     Case "Graph"
                         GraphReset(GraphAreaEnum.Graph)
                 End Select
+                ' The default format scales the axis automatically.
+                If cmGraphObject.Text.StartsWith("Axis") Then chkAutoScale.Checked = True
             Case tb_ResetLast.Name
                 ' This restores the format snapshot taken at the last save and reapplies it to
                 ' this chart.

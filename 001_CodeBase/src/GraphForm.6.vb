@@ -77,6 +77,13 @@ Partial Friend Class GraphForm
             GraphAxisTickCountSet(GraphAreaEnum.XAxis, CType(axisRange(3), Integer)) 'Minor ticks
 
         End If
+        ' The shown range follows the whole range again (a typed or zoomed one goes).
+        If area = GraphAreaEnum.Graph Or area = GraphAreaEnum.XAxis Or area = GraphAreaEnum.XAxisScale Then GraphAxisX.VisualRange.Auto = True
+
+        ' The junction labels stand at the top of the shown Y range: they are left out while the Y
+        ' range is reset and then put at its new top.
+        Dim JctsShown As Boolean = (area = GraphAreaEnum.Graph Or area = GraphAreaEnum.YAxis Or area = GraphAreaEnum.YAxisScale) AndAlso Jseries IsNot Nothing AndAlso Jseries.Visible
+        If JctsShown Then Jseries.Visible = False
 
         'Now do y-axis, first the title
         If area = GraphAreaEnum.Graph Or area = GraphAreaEnum.YAxis Then
@@ -108,6 +115,11 @@ Partial Friend Class GraphForm
                 GraphAxisY.NumericScaleOptions.GridSpacing = axisRange(2) 'step
                 'Minor ticks
                 GraphAxisTickCountSet(GraphAreaEnum.YAxis, CType(axisRange(3), Integer))
+        End If
+        If area = GraphAreaEnum.Graph Or area = GraphAreaEnum.YAxis Or area = GraphAreaEnum.YAxisScale Then GraphAxisY.VisualRange.Auto = True
+        If JctsShown Then
+            Jseries.Visible = True
+            ResetJunctionSeries()
         End If
 
         'Now do y2-axis, first the title
@@ -142,6 +154,7 @@ Partial Friend Class GraphForm
                 GraphAxisTickCountSet(GraphAreaEnum.YAxis2, CType(axisRange(3), Integer))
             End If
         End If
+        If area = GraphAreaEnum.Graph Or area = GraphAreaEnum.YAxis2 Or area = GraphAreaEnum.Yaxis2Scale Then GraphAxisY2.VisualRange.Auto = True
 
         'Now do series - first is the Legend
         If area = GraphAreaEnum.Graph Or area = GraphAreaEnum.Legend Then

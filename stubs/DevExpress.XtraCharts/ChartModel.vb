@@ -473,7 +473,19 @@ Namespace DevExpress.XtraCharts
         End Property
         Public Property AutoSideMargins As Boolean = True
         Public Property AlwaysShowZeroLevel As Boolean
+
+        ''' <summary>The margin beside the data; a change redraws the chart, as the range moves.</summary>
         Public Property SideMarginsValue As Double
+            Get
+                Return mSideMargins
+            End Get
+            Set(value As Double)
+                If value = mSideMargins Then Return
+                mSideMargins = value
+                Changed()
+            End Set
+        End Property
+        Private mSideMargins As Double
 
         ''' <summary>The set minimum, or (Auto) the one the chart took from its data.</summary>
         Public Property MinValue As Object

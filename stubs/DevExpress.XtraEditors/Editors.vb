@@ -169,7 +169,7 @@ Namespace DevExpress.XtraEditors
         Implements ISupportInitialize
 
         Private ReadOnly mTips As EditorToolTips
-        Private ReadOnly mButtonBar As New FlowLayoutPanel With {.AutoSize = True, .FlowDirection = FlowDirection.RightToLeft, .WrapContents = False, .BackColor = Color.Transparent}
+        Private ReadOnly mButtonBar As New FlowLayoutPanel With {.AutoSize = True, .AutoSizeMode = AutoSizeMode.GrowAndShrink, .FlowDirection = FlowDirection.RightToLeft, .WrapContents = False, .BackColor = Color.Transparent}
 
         Public Event CustomButtonClick As XtraBars.Docking2010.BaseButtonEventHandler
 

@@ -505,9 +505,16 @@ Namespace DevExpress.XtraTreeList
             End Set
         End Property
 
+        ''' <summary>The nodes shown when scrolled to: each node whose parents are all expanded, on screen or not.</summary>
         Public ReadOnly Property VisibleNodesCount As Integer
             Get
-                Return GetNodeList().Where(Function(n) n.View.TreeView Is View AndAlso n.View.IsVisible).Count()
+                Dim tn = View.Nodes.Cast(Of TreeNode)().FirstOrDefault()
+                Dim count = 0
+                While tn IsNot Nothing
+                    count += 1
+                    tn = tn.NextVisibleNode
+                End While
+                Return count
             End Get
         End Property
 

@@ -305,4 +305,109 @@ Public Class GraphResultsTests
         Assert.Empty(Dialogs.Messages)
     End Sub
 
+    ' J1 (20 psia) to J2 (14.7 psia) through pressure reducing valve J3 set at 17 psia (what its
+    ' window's OK leaves), beside pipe 1: Graph Results opens after the run, its control valve
+    ' list holding J3 alone, unselected.
+    <Fact>
+    Public Sub GraphResultsOfAModelWithAControlValveOpens()
+        BuildTwoPressureModel(20.0!)
+        Dim J As Integer = AddPathThrough(JunctionTypeEnum.CONTROL_VALVE, 1, 2)
+        With JctObj(J).JControlValve
+            .ValveType = 0 : .ControlType = 1 : .ControlValue = 17 : .ControlUnits = "psia" : .LossType = -1
+        End With
+        JctObj(J).IsJctDefined(False, False)
+        RunAndShowGraphs()
+        Assert.Equal(1, FORMGraphData.chklst_PvSControlValves.Items.Count)
+        Assert.True(FORMGraphData.chklst_PvSControlValves.GetItemChecked(0))
+        Assert.Equal(-1, FORMGraphData.chklst_PvSControlValves.SelectedIndex)
+        Assert.Empty(Dialogs.Messages)
+    End Sub
+
+    ' The Profile tab's parameter tree: its row, a second row by the Add button and a secondary Y
+    ' row under the first (Add, Insert Secondary Y with the first row clicked) are shown, the tree
+    ' 20 + 3 x 16 + 2 = 70 px high (header, rows of 16 px, 2 below); a click on the third row's
+    ' Units cell, 20 + 2 x 16 + 8 = 60 px down the tree, finds that row.
+    <Fact>
+    Public Sub ProfileParameterTreeShowsItsRows()
+        BuildTwoPressureModel()
+        RunAndShowGraphs()
+        ProfileOf(0)
+        With FORMGraphData.tvw_ProfileParameters
+            Dim Tree As DevExpress.XtraTreeList.TreeList = .tvw_Params
+            .btAdd.PerformButtonClick()
+            Tree.FocusedNode = Tree.Nodes(0)
+            .mAddInsertSecondaryY.PerformClick()
+            Assert.Equal(70, Tree.Height)
+            Dim Units As Drawing.Rectangle = Tree.ViewInfo.RowsInfo(0).Cells.Single(Function(c) c.Column Is .clUnitsDisp).Bounds
+            Dim Hit As DevExpress.XtraTreeList.TreeListHitInfo = Tree.CalcHitInfo(New Drawing.Point(Units.X + 4, 60))
+            Assert.Same(Tree.Nodes(1), Hit.Node)
+            Assert.Same(.clUnitsDisp, Hit.Column)
+        End With
+        Assert.Empty(Dialogs.Messages)
+    End Sub
+
+    ' Profile of pipe 1 (air at 68 deg. F, 14.8 to 14.7 psia) with Temperature Static picked in
+    ' the tree's Parameter cell and a pipe alert of at most 85 deg. F ticked in its DA column: the
+    ' alert's line stands at 85 deg. F (544.67 deg. R less 459.67), not at 85 - 459.67 = -374.67.
+    <Fact>
+    Public Sub TemperatureDesignAlertIsDrawnAtItsLimit()
+        BuildTwoPressureModel()
+        RunAndShowGraphs()
+        Dim SetIndex As Integer = DesignAlertMgr.CreateNewDASet("Max T", COMPDATA.objtypesEnum.objtypePipe, CDesignAlertSet.actiontypeEnum.actiontypeAny_OR)
+        DesignAlertMgr.DesignAlertSet(SetIndex).AddDAParameter(ColumnEnum.Pipe_Temperature_Static, MaxMinEnum.MaxFlag, 85.0!, "deg. F")
+        PipeObj(1).AddDesignAlert(DesignAlertMgr.DesignAlertSet(SetIndex).DASetID, 2)
+        ProfileOf(0)
+        With FORMGraphData
+            Dim Tree As DevExpress.XtraTreeList.TreeList = .tvw_ProfileParameters.tvw_Params
+            Tree.FocusedNode = Tree.Nodes(0)
+            GetType(DevExpress.XtraTreeList.TreeList).GetMethod("ShowEditorAt", Hidden).Invoke(Tree, {Tree.Nodes(0), .tvw_ProfileParameters.clParameter})
+            Dim Editor As ComboBox = CType(Tree.ActiveEditor, ComboBox)
+            Editor.SelectedIndex = Editor.Items.Cast(Of Object).ToList().FindIndex(Function(i) Editor.GetItemText(i) = "Temperature Static")
+            Tree.CloseEditor()
+            GetType(DevExpress.XtraTreeList.TreeList).GetMethod("ChangeCellValue", Hidden).Invoke(Tree, {Tree.Nodes(0), .tvw_ProfileParameters.clDA, True})
+            .btn_Apply.PerformClick()
+        End With
+        Assert.Empty(Dialogs.Messages)
+        Assert.Equal("Temperature Static (deg. F)", FORMGraph.GraphAxisY.Title.Text)
+        Dim Alert As DevExpress.XtraCharts.Series = FORMGraph.GRA_Data.Series.Cast(Of DevExpress.XtraCharts.Series)().Single(Function(s) s.LegendText = "Max T")
+        Dim Drawn As List(Of DevExpress.XtraCharts.SeriesPoint) = Points(Alert).Where(Function(p) Not p.IsEmpty).ToList()
+        Assert.NotEmpty(Drawn)
+        Assert.All(Drawn, Sub(p) Assert.Equal(85.0, p.Values(0), 3))
+    End Sub
+
+    ' Profile of pipes 2 and 3 (500 ft each, 14.8 to 14.7 psia) from the Format menu: X typed
+    ' 300..900 with Auto Scale unticked and the graph generated again, then Reset to Default
+    ' Format: the X axis shows 0..1000 ft again, Auto Scale ticked. Y typed 10..60, then Auto
+    ' Scale ticked: the junction labels leave the typed 60 and the axis again spans the data,
+    ' its top just above 14.8 psia.
+    <Fact>
+    Public Sub ResetAndAutoScaleLeaveATypedRange()
+        RunBranchPath()
+        ProfileOf(1, 2)
+        FORMGraphData.btn_Apply.PerformClick()
+        Dim Format As ToolStripDropDownItem = CType(ToolbarItem(FORMGraph.tsb_Graph_Results.Items, FORMGraph.cmFormat), ToolStripDropDownItem)
+        Dim TypeRange = Sub(Cmd As C1.Win.C1Command.C1Command, Min As String, Max As String)
+                            ToolbarItem(Format.DropDownItems, Cmd).PerformClick()
+                            FORMGraph.chkAutoScale.Checked = False
+                            FORMGraph.txtMin.Text = Min
+                            FORMGraph.txtMax.Text = Max
+                        End Sub
+        Dim Shown = Function(Axis As DevExpress.XtraCharts.Axis2D) As Double()
+                        FORMGraph.GRA_Data.Refresh()
+                        Return {CDbl(Axis.VisualRange.MinValue), CDbl(Axis.VisualRange.MaxValue)}
+                    End Function
+        TypeRange(FORMGraph.tb_Gr_FmtAxisX, "300", "900")
+        FORMGraphData.btn_Apply.PerformClick()
+        Assert.Equal({300.0, 900.0}, Shown(FORMGraph.GraphAxisX))
+        ToolbarItem(Format.DropDownItems, FORMGraph.tb_ResetDefault).PerformClick()
+        Assert.Equal({0.0, 1000.0}, Shown(FORMGraph.GraphAxisX))
+        Assert.True(FORMGraph.chkAutoScale.Checked)
+        TypeRange(FORMGraph.tb_gr_FmtAxisY, "10", "60")
+        FORMGraph.chkAutoScale.Checked = True
+        Dim Y As Double() = Shown(FORMGraph.GraphAxisY)
+        Assert.InRange(Y(0), -1.0, 14.7)
+        Assert.InRange(Y(1), 14.8, 14.9)
+        Assert.Empty(Dialogs.Messages)
+    End Sub
+
 End Class
