@@ -289,7 +289,17 @@ Partial Public Class MDI_Form
 
     Public Sub MNU_EditSelectSpecial()
         Dim SPF As New SelectSpecialForm
-        SPF.ShowDialog(Me)
+        If SPF.ShowDialog(Me) <> DialogResult.OK Then Exit Sub
+        ' The ticked pipes and junctions (the lists' values are their indexes) are selected on the
+        ' workspace.
+        FORMWorkspace.DiagramWS.Selection.Clear()
+        For i As Integer = 0 To SPF.LST_ShowPipes.AFTList.Count - 1
+            If SPF.LST_ShowPipes.GetItemChecked(i) Then FORMWorkspace.DiagramWS.Selection.Add(PipeObj(SPF.LST_ShowPipes.AFTList(i).Value).GoPipe)
+        Next
+        For i As Integer = 0 To SPF.LST_ShowJcts.AFTList.Count - 1
+            If SPF.LST_ShowJcts.GetItemChecked(i) Then FORMWorkspace.DiagramWS.Selection.Add(JctObj(SPF.LST_ShowJcts.AFTList(i).Value).GoJunction.Image)
+        Next
+        FORMWorkspace.UpdateSelectionCount()
     End Sub
 
     ''' <summary>
@@ -602,10 +612,19 @@ Partial Public Class MDI_Form
     End Sub
 
     ''' <summary>
-    ''' Lists the objects that are not defined yet.
+    ''' Lists the objects that are not defined yet in the workspace's panel for them, at its right;
+    ''' the command again hides the panel.
     ''' </summary>
     Public Sub MNU_ViewUndefined(ByVal OwnerForm As Form)
-        ShowObjStatus(True)
+        With FORMWorkspace
+            If .UndefinedObjectsForm1.Parent Is Nothing Then
+                .UndefinedObjectsForm1.Dock = DockStyle.Fill
+                .pnlUndefined.Controls.Add(.UndefinedObjectsForm1)
+            End If
+            .UndefinedObjectsForm1.LoadListBoxes()
+            .pnlUndefined.Visible = Not .pnlUndefined.Visible
+        End With
+        SetActiveForm(FORMWorkspace)
         OwnerForm.Activate()
     End Sub
 

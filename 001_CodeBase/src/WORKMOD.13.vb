@@ -602,6 +602,24 @@ Partial Module WORKMOD
                 Case editEnum.EditPasteCopy
                     WorkspacePasteCopy(wrkspace, ProcessClipStrOffsetEnum.none, 0)
                 Case editEnum.EditDeleted
+                    ' The undo brought the deleted objects back last in their lists, as many of
+                    ' each as the counts of the undo text give (WorkspaceUndoDelete): those, not
+                    ' what is selected now, are selected and deleted again.
+                    Dim UndoLines() As String = FORMWorkspace.UndoString.Split({vbCrLf}, StringSplitOptions.None)
+                    Dim NumJcts As Integer = CInteger(Mid(UndoLines(0), Len("NumberOfJunctions") + 2))
+                    Dim NumPipes As Integer = CInteger(Mid(UndoLines(NumJcts + 1), Len("NumberOfPipes") + 2))
+                    Dim NumAnnotations As Integer = CInteger(Mid(UndoLines(NumJcts + NumPipes + 2), Len("NumberOfAnnotations") + 2))
+                    NoItemsSelected(False)
+                    For i As Integer = MaxJctIndex - NumJcts + 1 To MaxJctIndex
+                        JctObj(i).Selected = True
+                    Next i
+                    For i As Integer = MaxPipeIndex - NumPipes + 1 To MaxPipeIndex
+                        PipeObj(i).Selected = True
+                    Next i
+                    For i As Integer = AnnotationMgr.NumAnnotations - NumAnnotations + 1 To AnnotationMgr.NumAnnotations
+                        AnnotationMgr.Annotation(i).Selected = True
+                    Next i
+                    SetSelectedArrays()
                     WorkspaceDelete(True)
                 Case editEnum.EditDuplicate
                     WorkspaceUndoDelete(wrkspace)

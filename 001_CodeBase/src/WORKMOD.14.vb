@@ -668,6 +668,8 @@ Partial Module WORKMOD
             End If
         Loop
         UpdateJctImages()
+        ' A property window ends the workspace's undo state, as a global edit does.
+        FORMWorkspace.UndoFlag = editEnum.EditNone
 
     End Sub
 

@@ -467,8 +467,9 @@ Namespace DevExpress.XtraEditors
             End Set
         End Property
 
-        Protected Overrides Sub OnValueChanged(e As EventArgs)
-            MyBase.OnValueChanged(e)
+        ' From the value's own event: Mono's track bar raises it when its value is set, without
+        ' calling OnValueChanged.
+        Private Sub TrackBarControl_ValueChanged(sender As Object, e As EventArgs) Handles Me.ValueChanged
             mProperties.RaiseValueChanged(Me)
             mProperties.RaiseEditValueChanged(Me)
             RaiseEvent EditValueChanged(Me, EventArgs.Empty)

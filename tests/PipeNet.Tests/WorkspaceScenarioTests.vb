@@ -574,4 +574,88 @@ Public Class WorkspaceScenarioTests
         Return Window
     End Function
 
+    ' Edit, Delete on P2, picked by a click, and Edit, Undo bring P2 back; with P1 then clicked,
+    ' Edit, Redo Delete deletes P2 again, not P1. Undone once more, the Redo Delete ends when P1's
+    ' window, opened from the Model Data window, takes a length of 450 ft: the Edit menu offers
+    ' nothing to undo or redo.
+    <Fact>
+    Public Sub RedoDeleteDeletesWhatTheUndoBroughtBack()
+        BuildFourJunctionModel(100)
+        Click(New Drawing.PointF(JctCentre(2).X, (JctCentre(2).Y + JctCentre(3).Y) / 2))
+        ClickCommand(FORMMenus.tb_Edit_Delete)
+        ClickCommand(FORMMenus.tb_Edit_Undo)
+        Click(New Drawing.PointF((JctCentre(1).X + JctCentre(2).X) / 2, JctCentre(1).Y))
+        Assert.Equal("&Redo Delete", FORMMenus.tb_Edit_Undo.Text)
+        ClickCommand(FORMMenus.tb_Edit_Undo)
+        Assert.Equal({1, 3}, Enumerable.Range(1, MaxPipeIndex).Select(Function(p) PipeObj(p).Number).ToArray())
+
+        ClickCommand(FORMMenus.tb_Edit_Undo)
+        FORMMDI.SetActiveForm(FORMInput)
+        Dialogs.Answer(Of PipeForm)(Sub(f)
+                                        f.TXT_Length.Text = "450"
+                                        f.BTN_OK.PerformClick()
+                                    End Sub)
+        With FORMInput.GRD_PipeInput
+            .Row = Enumerable.Range(1, .Rows - 1).First(Function(r) .TextMatrix(r, 0) = "1")
+            GetType(Control).GetMethod("OnDoubleClick", Hidden).Invoke(FORMInput.GRD_PipeInput, {EventArgs.Empty})
+        End With
+        Assert.Equal(450.0!, PipeObj(PipeIndexFromTag(1)).LengthTotal)
+        Assert.False(FORMMenus.tb_Edit_Undo.Enabled)
+        Assert.Equal(3, MaxPipeIndex)
+    End Sub
+
+    ' Edit, Select Special with the pipes' All and J3 ticked: OK selects P1, P2, P3 and J3 on the
+    ' workspace.
+    <Fact>
+    Public Sub SelectSpecialSelectsTheTickedObjects()
+        BuildFourJunctionModel(100)
+        Dialogs.Answer(Of SelectSpecialForm)(Sub(f)
+                                                 f.BTN_SelectPipes_All.PerformClick()
+                                                 f.LST_ShowJcts.SetItemChecked(f.LST_ShowJcts.AFTListGetIndex(JctIndexFromTag(3)), True)
+                                                 f.BTN_OK.PerformClick()
+                                             End Sub)
+        ClickCommand(FORMMenus.tb_Edit_SelectSpecial)
+        Assert.Equal({1, 2, 3}, Enumerable.Range(1, NumberSelectedPipes).Select(Function(i) PipeObj(SelectPipeArray(i)).Number).ToArray())
+        Assert.Equal({3}, Enumerable.Range(1, NumberSelectedJunctions).Select(Function(i) JctObj(SelectJctArray(i)).Number).ToArray())
+        Assert.Equal(4, FORMWorkspace.DiagramWS.Selection.Count)
+    End Sub
+
+    ' View, List Undefined Objects shows the workspace's panel at its right with the objects not yet
+    ' defined: the three pipes, which have no length or diameter, and the assigned pressures J1 and
+    ' J4, which have no pressure; the command again hides it.
+    <Fact>
+    Public Sub ListUndefinedObjectsShowsTheUndefinedObjects()
+        BuildFourJunctionModel(100)
+        ClickCommand(FORMMenus.tb_View_ListUndefined)
+        Assert.True(FORMWorkspace.pnlUndefined.Visible)
+        Assert.Same(FORMWorkspace.pnlUndefined, FORMWorkspace.UndefinedObjectsForm1.Parent)
+        Assert.Equal({"P1 (Pipe)", "P2 (Pipe)", "P3 (Pipe)"}, FORMWorkspace.UndefinedObjectsForm1.LST_Pipes.Items.Cast(Of String)())
+        Assert.Equal({"J1", "J4"}, FORMWorkspace.UndefinedObjectsForm1.LST_Jcts.Items.Cast(Of String)())
+        ClickCommand(FORMMenus.tb_View_ListUndefined)
+        Assert.False(FORMWorkspace.pnlUndefined.Visible)
+    End Sub
+
+    ' The base layer's options, opened by a click on its options cell: New Pipe Thickness moved to 5
+    ' and New Junction Size to its 50 % mark show 5 and 50 % and become the layer's defaults.
+    <Fact>
+    Public Sub LayerDefaultSlidersSetTheLayersDefaults()
+        FORMMDI.MNU_FileNew()
+        Dim Layers As Workspace_Layers_UC = FORMMDI.WorkspaceLayers
+        FORMMDIControls.tabTop.SelectedTabPage = FORMMDIControls.tbLayers
+        Dim Tree As DevExpress.XtraTreeList.TreeList = Layers.TreeList_Layer
+        Tree.FocusedNode = Tree.Nodes(1).Nodes(0)
+        Dim Cell As Drawing.Rectangle = Tree.ViewInfo.RowsInfo(Tree.FocusedNode).Cells.First(Function(c) c.Column Is Layers.cl_Options).Bounds
+        GetType(Control).GetMethod("OnMouseDown", Hidden).Invoke(Tree, New Object() {New MouseEventArgs(MouseButtons.Left, 1, Cell.X + Cell.Width \ 2, Cell.Y + Cell.Height \ 2, 0)})
+        Dim Options As Workspace_Layers_PipeJunction_UC = Layers.frmWorkspaceLayersSetup.UC_PipeJunctions
+        Options.tbr_PipeThicknessDefault.Value = 5
+        Options.tbr_JctSizeDefault.Value = JunctionSizesPct(50)
+        Assert.Equal("5", Options.lbl_PipeThicknessDefaultValue.Text)
+        Assert.Equal("50%", Options.lbl_JctSizeDefaultValue.Text)
+        Layers.frmWorkspaceLayersSetup.BTN_OK.PerformClick()
+        With WorkspaceLayersDS.LayerSettingPipesJunctions.FindByLayerID(1)
+            Assert.Equal(5, .PipeThickness)
+            Assert.Equal(2, .JunctionSize)
+        End With
+    End Sub
+
 End Class
