@@ -315,7 +315,7 @@ Partial Friend Class CJctHeatExch
 
         Select Case ParamNum
             Case MDParamEnum.JCT_MD_HEATEXCH_TYPE
-                ClipString = ClipString & vbTab & JUNCTION.HeatExchTypeText(-1)
+                ClipString = ClipString & vbTab & JUNCTION.HeatExchTypeText(HexType)
             Case MDParamEnum.JCT_MD_HEAT_LOSS_TYPE
                 Select Case LossType
                     Case 1

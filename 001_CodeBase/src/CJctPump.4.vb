@@ -31,7 +31,7 @@ Partial Friend Class CJctPump
                     Case 5
                         ClipString = ClipString & vbTab & "Fixed Compresion Ratio"
                 End Select
-            Case 105 'design head/pr
+            Case pumpDESIGN_FLOW_RATE 'design head/pr
                 ' Width rule: value and units, plus a slurry flow cell in settling slurry mode.
                 ' The final Else writes the same number of blanks so the columns match.
                 If UnitsExist(DesignFlowHeadUnits) Then
@@ -49,7 +49,7 @@ Partial Friend Class CJctPump
                         ClipString = ClipString & vbTab
                     End If
                 End If
-            Case 103 'configuration name
+            Case eModeDia.cpCurConfig 'configuration name
                 ' Configurations are read from index 1. A CurrentConfig of 0 or less means none is
                 ' selected, and it is never used as an index.
                 If PumpType = 0 And CurrentConfig > 0 Then
@@ -59,7 +59,7 @@ Partial Friend Class CJctPump
                 Else
                     ClipString = ClipString & vbTab & "N/A"
                 End If
-            Case 118 'flows and pressures
+            Case pumpCIV 'flows and pressures
                 If PumpType = 0 Then
                     If FlowType = 0 Then
                         ClipString = ClipString & vbTab & "Vol. Flow Rate"
@@ -78,7 +78,7 @@ Partial Friend Class CJctPump
                 Else
                     ClipString = ClipString & vbTab & vbTab & vbTab & vbTab
                 End If
-            Case 119
+            Case pumpC
                 If PumpType = 0 And CurrentConfig > 0 Then
                     With mvarPumpConfig(CurrentConfig)
                         If .CurveFitType = 1 Then
@@ -125,7 +125,7 @@ Partial Friend Class CJctPump
                 Else
                     ClipString = ClipString & vbTab & vbTab & vbTab & vbTab & vbTab
                 End If
-            Case 121
+            Case pumpEFF_CURVE
                 If PumpType = 0 And CurrentConfig > 0 Then
                     With mvarPumpConfig(CurrentConfig)
                         If .EffCurveFitType = 1 Then
@@ -147,7 +147,7 @@ Partial Friend Class CJctPump
                 Else
                     ClipString = ClipString & vbTab & vbTab & vbTab & vbTab & vbTab
                 End If
-            Case 114
+            Case pumpREF_DENSITY
                 Select Case RefDensityType
                     Case GlobalMod.refdensityEnum.NoCorrection
                         ' Each case writes two cells: either a label and a blank, or a value and
@@ -164,13 +164,13 @@ Partial Friend Class CJctPump
                 Else
                     ClipString = ClipString & vbTab & ""
                 End If
-            Case 151
+            Case pumpADD_PRESS_TYPE
                 If Stagnation = 0 Then
                     ClipString = ClipString & vbTab & "Stagnation"
                 Else
                     ClipString = ClipString & vbTab & "Static"
                 End If
-            Case 123
+            Case pumpRUNOUT_FLOW_RATE
                 If PumpType = 0 And CurrentConfig > 0 Then
                     If UnitsExist(mvarPumpConfig(CurrentConfig).RunoutFlowUnits) Then
                         ClipString = ClipString & vbTab & ToSTR(mvarPumpConfig(CurrentConfig).RunoutFlow)
@@ -181,7 +181,7 @@ Partial Friend Class CJctPump
                 Else
                     ClipString = ClipString & vbTab & vbTab
                 End If
-            Case 106
+            Case pumpSPEED
                 If PumpType = 0 And ControlType = 0 Then
                     ' Speed is held as a fraction, so 0.85 is shown as 85. It is only shown when
                     ' ControlType is 0.
@@ -189,7 +189,7 @@ Partial Friend Class CJctPump
                 Else
                     ClipString = ClipString & vbTab & ""
                 End If
-            Case 152
+            Case pumpCONTROL_VALUE
                 ' Width rule: value, units and the pressure location cell, plus a slurry cell in
                 ' settling mode. The Else branch writes matching blanks.
                 If PumpType = 0 And UnitsExist(ControlUnits) And ControlType <> 0 Then
@@ -219,7 +219,7 @@ Partial Friend Class CJctPump
                         ClipString = ClipString & vbTab
                     End If
                 End If
-            Case 107
+            Case pumpCONTROL_ACTIVE
                 ' Writes one cell only for suction or discharge pressure control. A
                 ' ControlIfExceeded outside 0 to 2 writes nothing.
                 If IsControlDischargePressurePump = True Or IsControlSuctionPressurePump = True Then
@@ -234,30 +234,30 @@ Partial Friend Class CJctPump
                 Else
                     ClipString = ClipString & vbTab
                 End If
-            Case 110
+            Case pumpHEAT
                 ClipString = ClipString & vbTab & ToSTR(ThermalPercentage)
                 ClipString = ClipString & vbTab & ThermalPercentageUnits
-            Case 108
+            Case pumpVisCorrection
                 If ViscosityCorrection <> 0 Then
                     ClipString = ClipString & vbTab & "Yes"
                 Else
                     ClipString = ClipString & vbTab & "No"
                 End If
-            Case 124
+            Case pumpCOMPRESSION_PROCESS
                 ' A ThermalPercentage of zero or less is shown as Adiabatic instead of a number.
                 If ThermalPercentage > 0 Then
                     ClipString = ClipString & vbTab & ToSTR(ThermalPercentage)
                 Else
                     ClipString = ClipString & vbTab & "Adiabatic"
                 End If
-            Case 112
+            Case pumpSHAFT_SIZE
                 If UnitsExist(ShaftSizeUnits) Then
                     ClipString = ClipString & vbTab & ToSTR(ShaftSize)
                     ClipString = ClipString & vbTab & Trim(ShaftSizeUnits)
                 Else
                     ClipString = ClipString & vbTab & vbTab
                 End If
-            Case 113
+            Case pumpMAX_DIAMETER
                 If UnitsExist(MaxMinImpellerDiaUnits) Then
                     ClipString = ClipString & vbTab & ToSTR(MaxImpellerDia)
                     ClipString = ClipString & vbTab & ToSTR(MinImpellerDia)
@@ -265,7 +265,7 @@ Partial Friend Class CJctPump
                 Else
                     ClipString = ClipString & vbTab & vbTab & vbTab
                 End If
-            Case 111
+            Case pumpSeal
                 ' A CurrentSealDrag of 0 or less means no seal drag entry is selected, so two
                 ' blanks are written.
                 If CurrentSealDrag > 0 Then
@@ -278,7 +278,7 @@ Partial Friend Class CJctPump
                 Else
                     ClipString = ClipString & vbTab & vbTab
                 End If
-            Case 127
+            Case pumpNPSH_REF_ELEV
                 ' The NPSH reference elevation is shown in the parent junction's elevation units,
                 ' so it depends on those units being present.
                 If UnitsExist(ParentObj.ElevationUnits) Then
@@ -392,7 +392,7 @@ Partial Friend Class CJctPump
                         ClipString = ClipString & vbTab & "Does Not Exist"
                     End If
                 End If
-            Case 115
+            Case pumpSIZING
                 ' Only flag values 5, 3 and 2 have labels. Any other value, including 1 and 4,
                 ' shows None.
                 If mvarOptimizeFlag = 5 Then
@@ -404,14 +404,14 @@ Partial Friend Class CJctPump
                 Else
                     ClipString = ClipString & vbTab & "None"
                 End If
-            Case 116
+            Case pumpPLIST
                 ' The pump list name only applies to the sized state, flag 5.
                 If mvarOptimizeFlag = 5 Then
                     ClipString = ClipString & vbTab & PumpListName
                 Else
                     ClipString = ClipString & vbTab & "N/A"
                 End If
-            Case 117
+            Case eModeDia.cpConstraints
                 ' constraint display
                 If mvarNumConstraints = 0 Then
                     ClipString = ClipString & vbTab & "None"
@@ -426,7 +426,7 @@ Partial Friend Class CJctPump
                     Next i
                     ClipString = ClipString & vbTab & constrainttext
                 End If
-            Case 128
+            Case pumpNOMINAL_EFF
                 'nominal efficiency
                 If UnitsExist(NominalEfficiencyUnits) Then
                     ClipString = ClipString & vbTab & ToSTR(NominalEfficiency)
@@ -434,7 +434,7 @@ Partial Friend Class CJctPump
                 Else
                     ClipString = ClipString & vbTab & vbTab
                 End If
-            Case 129
+            Case pumpNOMINAL_NPSH
                 'nominal npsh
                 If UnitsExist(NominalNPSHUnits) Then
                     ClipString = ClipString & vbTab & ToSTR(NominalNPSH)

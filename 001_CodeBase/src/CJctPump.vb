@@ -468,6 +468,41 @@ Partial Friend Class CJctPump
 			End If
 		End Get
 	End Property
+	''' <summary>
+	''' Takes the column list from the shared object of this type in AllJctTypeObj.
+	''' </summary>
+	Public Sub TransferMDSettings()
+		Dim iCount As Integer
+
+		With AllJctTypeObj.JPump
+			mvarNumMDParameters = .NumMDParams
+			ReDim mvarMDParameters(mvarNumMDParameters)
+			For iCount = 1 To mvarNumMDParameters
+				mvarMDParameters(iCount) = .MDParam(iCount)
+			Next
+		End With
+	End Sub
+	''' <summary>
+	''' One change of Import Excel Change Data: the special condition (none, off with no flow, off with
+	''' flow through, as the window offers them) or the fixed flow rate of a fixed flow compressor, in
+	''' its own units.
+	''' </summary>
+	Public Function ChangeJctSpecificParams(ByRef PrameterID As COMPDATA.ChangeParamsEnum, ByRef ChangeCode As COMPDATA.ChangeCodeEnum, ByRef NewSingleParam As Single, ByRef NewIntParam As Integer, ByRef NewStringParam As String) As COMPDATA.ChangeObjErrorEnum
+		Dim NewValue As Single
+		ChangeJctSpecificParams = COMPDATA.ChangeObjErrorEnum.chngerrNone
+		Select Case PrameterID
+			Case COMPDATA.ChangeParamsEnum.prmPipeSpecialCond
+				If NewIntParam < 0 Or NewIntParam > 2 Then ChangeJctSpecificParams = COMPDATA.ChangeObjErrorEnum.chngerrParamValueInvalid
+			Case COMPDATA.ChangeParamsEnum.prmJctPumpFlow
+				If PumpType <> 1 And PumpType <> 2 Then Return COMPDATA.ChangeObjErrorEnum.chngerrParamConflict
+				NewValue = DesignFlowHead
+				ChangeSingleValue(ChangeCode, NewSingleParam, NewValue, ChangeJctSpecificParams)
+				If ChangeJctSpecificParams <> COMPDATA.ChangeObjErrorEnum.chngerrNone Then Exit Function
+				If NewValue >= 0 Then DesignFlowHead = NewValue Else ChangeJctSpecificParams = COMPDATA.ChangeObjErrorEnum.chngerrParamValueInvalid
+			Case Else
+				ChangeJctSpecificParams = COMPDATA.ChangeObjErrorEnum.chngerrInvalidParamID
+		End Select
+	End Function
 	Public ReadOnly Property SealDragName(ByVal Index As Integer) As String
 		Get
 			If EXE_Mode Then On Error Resume Next

@@ -491,6 +491,9 @@ Partial Friend Class CJctValve
 				ElseIf LossType = GlobalMod.lossTypeEnum.lossTypeResistanceCurve Then 
 					ClipString = ClipString & vbTab & "Resistance Curve"
 					
+				ElseIf LossType = 1 Then
+					' The valve window's K Constant.
+					ClipString = ClipString & vbTab & "K Constant"
 				End If
 			Case ValveMDParamNums.ValveMDValvePresentationStyle
 				If ValveSource = valveSourceEnum.valveSourceDarby3K Then

@@ -208,7 +208,7 @@ Partial Module COMPDATA
                                     ChngValueTxt = CellText
                                 Case Else
                                     CellText = GetCellTextFromWorksheet(AFTWSheet, i, 7)
-                                    If Err.Number > 0 Or CellText.Length = 0 Then
+                                    If Err.Number > 0 Or Not IsNumeric(CellText) Then
                                         ChngObjError = ChangeObjErrorEnum.chngerrExcelDataInvalid
                                         ChngMessage = "Change Value in row = " & i.ToString & ", col = " & 7.ToString & " is invalid"
                                         Err.Clear()
@@ -272,7 +272,7 @@ Partial Module COMPDATA
                                 ChngValueTxt = CellText
                             Case Else
                                 CellText = GetCellTextFromWorksheet(AFTWSheet, i, 7)
-                                If Err.Number > 0 Or CellText.Length = 0 Then
+                                If Err.Number > 0 Or Not IsNumeric(CellText) Then
                                     ChngObjError = ChangeObjErrorEnum.chngerrExcelDataInvalid
                                     ChngMessage = "Change Value in row = " & i.ToString & ", col = " & 7.ToString & " is invalid"
                                     Err.Clear()

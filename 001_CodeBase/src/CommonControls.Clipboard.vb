@@ -1,5 +1,16 @@
 Partial Module CommonControls
 
+    ' The grid of Form that has the focus (within its containers), or Default when no shown grid has.
+    Friend Function FocusedGrid(ByVal Form As ContainerControl, ByVal [Default] As RENVEVIAGrid) As RENVEVIAGrid
+        Dim Focused As Control = Form.ActiveControl
+        Do While TypeOf Focused Is ContainerControl
+            Focused = CType(Focused, ContainerControl).ActiveControl
+        Loop
+        Dim Table As RENVEVIAGrid = TryCast(Focused, RENVEVIAGrid)
+        If Table Is Nothing OrElse Not Table.Visible Then Table = [Default]
+        Return Table
+    End Function
+
     ' Puts the whole grid, heading rows included, on the clipboard as tab-separated text, a line
     ' a row (a heading's line breaks become spaces), the form spreadsheets paste.
     Friend Sub CopyGridToClipboard(ByVal Grid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic)

@@ -1969,6 +1969,8 @@ Module GRAPHICS
                         MaxJctStrLen = UBound(JctString)
                     End If
                     JctString(NumberOfLines) = JctOutputParams(JctParamIndex).VRText
+                    ' The transient output mode shows the largest value over the run: VRText MxTr=.
+                    If VRImage = 2 And Not JctOutputParams(JctParamIndex).TextOnlyOutput Then JctString(NumberOfLines) = JctString(NumberOfLines).Replace("=", "").Trim() & " " & LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, "MxTr", "", "", "", "") & "="
 
                     If JctOutputParams(JctParamIndex).TextOnlyOutput Then
                         ReDim JctInputs(MaxJctIndex)
@@ -1992,6 +1994,7 @@ Module GRAPHICS
                         End With
 
                         GetJctOutputVars(JctParam, JctParamIndex, JctInputUnit, JctIndex, True, TimeStep, False, 5)
+                        If VRImage = 2 Then JctParam(JctIndex) = TransientMaxMin(False, JctIndex, JctParamIndex, JctInputUnit, True)
 
 
                         If InputSuccess And (JctParam(JctIndex) > GetSpecialOutputFlags(0, True)) And VisualOutput.ShowUnits Then
@@ -2133,13 +2136,14 @@ Module GRAPHICS
                     ElseIf VRImage = 2 Then
                         FirstPipeParam = PipeTransOutputParams(Math.Abs(ParamIndex))
                         ' A positive ID labels the transient maximum and a negative one the
-                        ' minimum; the text reads VRText MxTr= or VRText MnTr=.
+                        ' minimum; the text reads VRText MxTr= or VRText MnTr=, with the pipe
+                        ' table's VRText (the transient list's reads N/A).
                         If ParamIndex > 0 Then
                             PipeString(NumberOfLines) = " " & LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, "MxTr", "", "", "", "")
                         Else
                             PipeString(NumberOfLines) = " " & LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, "MnTr", "", "", "", "")
                         End If
-                        PipeString(NumberOfLines) = Trim(FirstPipeParam.VRText) & PipeString(NumberOfLines) & "="
+                        PipeString(NumberOfLines) = PipeOutputParams(PipeTransParamIndex).VRText.Replace("=", "").Trim() & PipeString(NumberOfLines) & "="
                     End If
 
                     If FirstPipeParam.TextOnlyOutput Then
@@ -2170,6 +2174,8 @@ Module GRAPHICS
                                 GetPipeOutputVars(NewPipeInputs, ParamIndex, PipeInputUnit, PipeIndex, True, True, -1, False, 5)
                             Case 1
                                 GetPipeOutputVars(NewPipeInputs, ParamIndex, PipeInputUnit, PipeIndex, False, True, TimeStep, False, 5)
+                            Case 2
+                                NewPipeInputs(PipeIndex) = TransientMaxMin(True, PipeIndex, PipeTransParamIndex, PipeInputUnit, ParamIndex > 0)
                         End Select
 
                         If ParamIndex = 89 Then 'short-term recurrence interval

@@ -240,13 +240,18 @@ Partial Public Class MDI_Form
     End Sub
 
     ''' <summary>
-    ''' Copies from the active window: the workspace objects, the graph, or the output table in focus.
+    ''' Copies from the active window: the workspace objects, the graph, the output or model data
+    ''' table in focus, or the visual report's picture.
     ''' </summary>
     Public Sub MNU_EditCopy()
         If PrimaryWindowActive = PrimaryWindowEnum.GRAPH_RESULTS_WINDOW Then
             MNU_EditCopyGraphics()
         ElseIf PrimaryWindowActive = PrimaryWindowEnum.OUTPUT_WINDOW Then
             CopyGridToClipboard(FORMOutput.ActiveTable())
+        ElseIf PrimaryWindowActive = PrimaryWindowEnum.MODEL_DATA_WINDOW Then
+            CopyGridToClipboard(FocusedGrid(FORMInput, FORMInput.GRD_PipeInput))
+        ElseIf PrimaryWindowActive = PrimaryWindowEnum.VISUAL_REPORT_WINDOW Then
+            Clipboard.SetImage(FORMVisual.DiagramVR.GetBitmap())
         Else
             WorkspaceCopy()
         End If

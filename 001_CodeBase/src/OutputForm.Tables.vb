@@ -36,13 +36,7 @@ Partial Friend Class OutputForm
 
     ''' <summary>The output table that has the focus, or the pipe table when none has.</summary>
     Friend Function ActiveTable() As RENVEVIAGrid
-        Dim Focused As Control = ActiveControl
-        Do While TypeOf Focused Is ContainerControl
-            Focused = CType(Focused, ContainerControl).ActiveControl
-        Loop
-        Dim Table As RENVEVIAGrid = TryCast(Focused, RENVEVIAGrid)
-        If Table Is Nothing OrElse Not Table.Visible Then Table = GRD_PipeOutput
-        Return Table
+        Return FocusedGrid(Me, GRD_PipeOutput)
     End Function
 
     ''' <summary>

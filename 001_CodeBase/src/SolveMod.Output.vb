@@ -107,7 +107,9 @@ Partial Module SolveMod
                     Case 7 : GetTankSumOutputVars(1, {0, j}, Values, Order(c).ParamID, Units, 0, True, OutputTimeStep)
                     Case Else : GetValveSumOutputVars(1, {0, j}, Values, Order(c).ParamID, Units, 0, True, OutputTimeStep)
                 End Select
-                Texts.Add(Params(Order(c).ParamID).HeaderNoUnits & "= " & OutputNumberText(Values(1), Values(1), Values(1)) & If(Len(Units) > 0, " " & Units, ""))
+                ' A value the summary tables show as N/A (or another special marker) is written as such.
+                Dim Text As String = If(Values(1) > GetSpecialOutputFlags(0, True), OutputNumberText(Values(1), Values(1), Values(1)) & If(Len(Units) > 0, " " & Units, ""), GetSpecialOutputText(Values(1)))
+                Texts.Add(Params(Order(c).ParamID).HeaderNoUnits & "= " & Text)
             Next c
             List1.Items.Add(JunctionTypeText(JctObj(j).JctType) & " " & JctObj(j).NumberAndName(True, 1, False) & ": " & String.Join(", ", Texts))
         Next j
@@ -241,6 +243,20 @@ Partial Module SolveMod
     Private Function TransientOutputSteps() As Integer()
         Dim Frequency As Integer = Math.Max(TransientControl.Frequency, 1)
         Return Enumerable.Range(0, TransientControl.TotalTimeSteps \ Frequency + 1).Select(Function(i) i * Frequency).ToArray()
+    End Function
+
+    ''' <summary>
+    ''' The largest (IsMax) or smallest value over the written steps of pipe (IsPipe) or junction Index's
+    ''' parameter ParamID in Units, as the transient max/min table finds it.
+    ''' </summary>
+    Friend Function TransientMaxMin(ByVal IsPipe As Boolean, ByVal Index As Integer, ByVal ParamID As Integer, ByVal Units As String, ByVal IsMax As Boolean) As Double
+        Dim Values() As Double = Nothing
+        Dim Series As New List(Of Double)
+        For Each s As Integer In TransientOutputSteps()
+            If IsPipe Then GetPipeOutputVars(Values, ParamID, Units, 0, False, True, s, True, 3) Else GetJctOutputVars(Values, ParamID, Units, 0, True, s, True, 3)
+            Series.Add(Values(Index))
+        Next s
+        Return If(IsMax, Series.Max(), Series.Min())
     End Function
 
 End Module

@@ -143,7 +143,7 @@ Partial Friend Class VisualOptionsForm
             For J = 0 To LST_JctResults.AFTList.Count - 1
                 If LST_JctResults.GetItemChecked(J) Then
                     Count = Count + 1
-                    If InOutType = GRAPHICS.VRModeEnum.ModeSteadyOutput And .VRParamFilter(InOutType) = OutputFilter_Control Then
+                    If InOutType <> GRAPHICS.VRModeEnum.ModeInput And .VRParamFilter(InOutType) = OutputFilter_Control Then
                         I = LST_JctResults.AFTList(J).Value
                         .JctParameters(InOutType, Count) = COMPDATA.OutputData.DisplayOrderJct(I).ParamID
                         .JctUnits(InOutType, Count) = COMPDATA.OutputData.DisplayOrderJct(I).OutputDisplayUnits

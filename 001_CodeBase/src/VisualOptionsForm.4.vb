@@ -505,10 +505,12 @@ Partial Friend Class VisualOptionsForm
         BTN_UserDefault.Top = BTN_RecallOptions.Top
         BTN_UserDefault.Left = BTN_RecallOptions.Left
 
-        OPT_InputOutput_TransientOutput.Visible = False
+        ' The transient output mode is offered after a time simulation.
+        Dim ShowTransient As Boolean = OutputData.IsThereOutput And FORMMDI.AnalysisType = analysisTypeEnum.analysisTypeTransientXTS
+        OPT_InputOutput_TransientOutput.Visible = ShowTransient
 
-        ' The frame is narrowed after the transient option is hidden.
-        FRM_InputOutputMode.Width = 153
+        ' The frame is narrowed when the transient option is hidden.
+        If Not ShowTransient Then FRM_InputOutputMode.Width = 153
 
         BTN_UserDefault.Visible = False
         BTN_SetAsDefault.Visible = False
@@ -574,6 +576,19 @@ Partial Friend Class VisualOptionsForm
             Next Temp
             LST_PipeResults.BindEnd()
             SortListBox(LST_PipeResults)
+        ElseIf InOutType = VRModeEnum.ModeTransientOutput And OPT_FilterParams_OutputControl.Checked Then
+            ' The output control's pipe transient parameters, each with its largest (the position
+            ' in DisplayOrderPipeTrans) and smallest value over the run (the position negated), as
+            ' the transient max/min table gives them.
+            For Temp = 1 To OutputData.NumPipeTransParamsUsed
+                With PipeTransOutputParams(OutputData.DisplayOrderPipeTrans(Temp).ParamID)
+                    If .TextOnlyOutput Then Continue For
+                    Dim Units As String = If(UnitsExist(OutputData.DisplayOrderPipeTrans(Temp).OutputDisplayUnits), " (" & OutputData.DisplayOrderPipeTrans(Temp).OutputDisplayUnits & ")", "")
+                    LST_PipeResults.AFTListAdd("Max " & .OutputCtrlName & Units, Temp)
+                    LST_PipeResults.AFTListAdd("Min " & .OutputCtrlName & Units, -Temp)
+                End With
+            Next Temp
+            LST_PipeResults.BindEnd()
         ElseIf OPT_FilterParams_OutputControl.Checked = True Then
             ' In output-control mode the list keeps the OutputData display order and is not
             ' sorted. Each item value here is the position in DisplayOrderPipe, not the

@@ -106,7 +106,7 @@ Imports System.Drawing.Drawing2D
                     If .PipeParameters(InOutType, i) = ParamID Then Return i
                 Next i
             Else
-                If InOutType = GRAPHICS.VRModeEnum.ModeSteadyOutput And Filter = OutputFilter_Control Then ParamID = COMPDATA.OutputData.DisplayOrderJct(ListValue).ParamID
+                If InOutType <> GRAPHICS.VRModeEnum.ModeInput And Filter = OutputFilter_Control Then ParamID = COMPDATA.OutputData.DisplayOrderJct(ListValue).ParamID
                 For i = 1 To .NumJctParams(InOutType)
                     If .JctParameters(InOutType, i) = ParamID Then Return i
                 Next i

@@ -709,4 +709,208 @@ Public Class GraphOutputTests
         Assert.Equal(0.0, PipeObj(PipeIndexFromTag(1)).InitialFlow, 6)
     End Sub
 
+    ''' <summary>
+    ''' Air from J1 (20 psia, 68 deg. F) through a compressor of a fixed flow of 0.12 lbm/s (J2), a
+    ''' valve of K 8 (J3) and a heat exchanger adding 2.5 Btu/s (J4) to J5 at 110 kPa; pipes of 1.44
+    ''' in and 20 ft, each junction set in its window.
+    ''' </summary>
+    Private Shared Sub BuildCompressorLine()
+        Dim Api As New AFTAPI.AFTAPIService
+        Dim Types() As JunctionTypeEnum = {JunctionTypeEnum.PRESSURE_KNOWN, JunctionTypeEnum.PUMP, JunctionTypeEnum.VALVE, JunctionTypeEnum.HEAT_EXCH, JunctionTypeEnum.PRESSURE_KNOWN}
+        For Tag As Integer = 1 To 5
+            Assert.Equal("", Api.AFTAPIAddJctByCoords(Types(Tag - 1), Tag, 150 * Tag, 100))
+            If Tag > 1 Then Assert.Equal("", Api.AFTAPIAddPipe(Tag - 1, Tag - 1, Tag))
+        Next
+        AutoConnectAll(False)
+        For Each Jct As Object() In {New Object() {1, 20.0!, "psia"}, New Object() {5, 110.0!, "kPa"}}
+            With JctObj(JctIndexFromTag(CInt(Jct(0)))).JPresKnown
+                .Pressure = CSng(Jct(1)) : .PressureUnits = CStr(Jct(2)) : .Temperature = 68 : .TemperatureUnits = "deg. F"
+            End With
+        Next
+        For p As Integer = 1 To 4
+            PipeObj(p).LengthUnits = "feet" : PipeObj(p).AddLengthSegment(20) : PipeObj(p).IDUnits = "inches" : PipeObj(p).ID = 1.44 : PipeObj(p).IsPipeDefined(True)
+        Next
+        ReDim SystemData.ProjectFluid(1)
+        SystemData.ProjectFluid(1) = New CFluid With {.FluidName = "air"}
+        SystemData.NumberOfProjectFluids = 1
+        SolverTests.SetInWindow(Of PumpForm)(JctIndexFromTag(2), Sub(f)
+                                                                     f.OPT_Type_MassFlowFixed.Checked = True
+                                                                     f.TXT_AssignedFlowPressure.Text = "0.12"
+                                                                     Change_ComboBox_ListIndex(f.CMB_FlowPressureUnits, "lbm/sec", False, False, False)
+                                                                     f.BTN_OK.PerformClick()
+                                                                 End Sub)
+        SolverTests.SetInWindow(Of ValveForm)(JctIndexFromTag(3), Sub(f)
+                                                                      f.OPT_Loss_KConstant.Checked = True
+                                                                      f.TXT_Loss.Text = "8"
+                                                                      f.BTN_OK.PerformClick()
+                                                                  End Sub)
+        SolverTests.SetInWindow(Of HexForm)(JctIndexFromTag(4), Sub(f)
+                                                                    f.OPT_Loss_KConstant.Checked = True
+                                                                    f.TXT_Loss.Text = "0"
+                                                                    f.TXT_Thermal_HeatFlowIn.Text = "2.5"
+                                                                    f.CMB_ThermalUnits_HeatFlowIn.Text = "Btu/s"
+                                                                    f.BTN_OK.PerformClick()
+                                                                End Sub)
+        For j As Integer = 1 To 5
+            Assert.True(JctObj(j).IsJctDefined(False, False))
+        Next
+        SetModelStatus(False, True, False)
+    End Sub
+
+    ' BuildCompressorLine run as a time simulation, J5 rising from 110 kPa at 0 s to 130 kPa at 1 s
+    ' in steps of 0.5 s; the Visual Report Control's Transient Output mode with 4 digits, the pipes'
+    ' Max and Min Mass Flow Rate and the junctions' Pressure Stagnation Inlet ticked. Hand: the
+    ' compressor passes its fixed 0.12 lbm/s at every step, so each pipe's largest and smallest
+    ' flow is 0.12 lbm/s; J5's largest pressure is its 130 kPa at 1 s, 130 / 6.894757 = 18.85
+    ' psia.
+    <Fact>
+    Public Sub VisualReportTransientOutputShowsTheLargestAndSmallestOverTheRun()
+        BuildCompressorLine()
+        With JctObj(JctIndexFromTag(5)).JPresKnown
+            .ClearAllTransientData(0)
+            .TransientData(0).AddXYData(0, 110, 1, 0, False)
+            .TransientData(0).AddXYData(1, 130, 1, 0, False)
+            .TransientData(0).YUnits(1) = "kPa"
+        End With
+        XTSEnabled = True
+        Try
+            Dialogs.Answer(Of TransientControlForm)(Sub(f)
+                                                       f.TXT_StopTime.Text = "1"
+                                                       f.TXT_TimeStep.Text = "0.5"
+                                                       f.BTN_OK.PerformClick()
+                                                   End Sub)
+            FORMMDI.MNU_AnalysisTime()
+            FORMMDI.MNU_AnalysisRun()
+            Dim Tick = Sub(List As CheckedListBox, Names() As String) Enumerable.Range(0, List.Items.Count).Where(Function(k) Names.Contains(List.GetItemText(List.Items(k)))).ToList().ForEach(Sub(k) List.SetItemChecked(k, True))
+            Dialogs.Answer(Of VisualOptionsForm)(Sub(f)
+                                                     f.OPT_InputOutput_TransientOutput.PerformClick()
+                                                     Tick(f.LST_PipeResults, {"Max Mass Flow Rate (lbm/sec)", "Min Mass Flow Rate (lbm/sec)"})
+                                                     Tick(f.LST_JctResults, {"Pressure Stagnation Inlet (psia)"})
+                                                     f.CMB_Digits.SelectedIndex = 3
+                                                     f.BTN_Show.PerformClick()
+                                                 End Sub)
+            FORMMDI.MNU_ViewVisualReport()
+        Finally
+            XTSEnabled = False
+            TransOutFile.CloseFile(False)
+        End Try
+        Assert.Empty(Dialogs.Messages)
+        For p As Integer = 1 To 4
+            Assert.EndsWith("m' MxTr=0.1200 lbm/sec" & vbNewLine & "m' MnTr=0.1200 lbm/sec", FORMVisual.LBL_ObjText(PipeObj(PipeIndexFromTag(p)).VRIndex).Text)
+        Next
+        Assert.Equal("J5" & vbNewLine & "Po In MxTr=18.85 psia", FORMVisual.LBL_ObjText(JctObj(JctIndexFromTag(5)).VRIndex).Text)
+    End Sub
+
+    ' BuildCompressorLine's rows of the Model Data window, with Heat Rate ticked for the heat
+    ' exchangers in the Model Data Control: the valve's loss model K Constant (K 8 typed), the
+    ' exchanger's type and its 2.5 Btu/s, the compressor's type and its fixed 0.12 lbm/sec.
+    <Fact>
+    Public Sub ModelDataRowsOfTheValveExchangerAndCompressor()
+        BuildCompressorLine()
+        Dialogs.Answer(Of InputPreferenceForm)(Sub(frm)
+                                                   frm.CMB_JunctionTypes.SelectedIndex = frm.CMB_JunctionTypes.AFTListGetIndex(JunctionTypeEnum.HEAT_EXCH)
+                                                   frm.LST_JctInputs.SetItemChecked(Enumerable.Range(0, frm.LST_JctInputs.Items.Count).First(Function(k) frm.LST_JctInputs.GetItemText(frm.LST_JctInputs.Items(k)) = "Heat Rate"), True)
+                                                   frm.BTN_OK.PerformClick()
+                                               End Sub)
+        FORMMDI.MNU_ViewModelData()
+        FORMMDI.SetActiveForm(FORMInput)
+        Assert.Empty(Dialogs.Messages)
+        Dim Cell = Function(JctType As JunctionTypeEnum, Header As String)
+                       Dim Grid As RENVEVIAGrid = FORMInput.GRDLST_JunctionInput.Single(Function(g) CInt(g.Parent.Tag) = JctType)
+                       Return Grid.TextMatrix(1, ColumnOf(Grid, Header))
+                   End Function
+        Assert.Equal("K Constant", Cell(JunctionTypeEnum.VALVE, "Loss Model"))
+        Assert.Equal("Specified Heat Rate In Constant", Cell(JunctionTypeEnum.HEAT_EXCH, "Type"))
+        Assert.Equal("2.5", Cell(JunctionTypeEnum.HEAT_EXCH, "Heat Rate"))
+        Assert.Equal("Btu/s", Cell(JunctionTypeEnum.HEAT_EXCH, "Heat Rate Units"))
+        Assert.Equal("Yes", Cell(JunctionTypeEnum.PUMP, "Object Defined"))
+        Assert.Equal("Mass Flow", Cell(JunctionTypeEnum.PUMP, "Comp./Fan Type"))
+        Assert.Equal("0.12", Cell(JunctionTypeEnum.PUMP, "Design Flow Rate"))
+        Assert.Equal("lbm/sec", Cell(JunctionTypeEnum.PUMP, "Design Flow Rate Units"))
+    End Sub
+
+    ' Copy Data... with the Model Data window in front copies its pipe table (the 1000 ft pipe 1);
+    ' the Visual Report's Copy puts its picture on the clipboard.
+    <Fact>
+    Public Sub CopyDataOfModelDataAndCopyOfTheVisualReport()
+        BuildTwoPressureModel()
+        FORMMDI.MNU_AnalysisRun()
+        Dialogs.Answer(Of InputPreferenceForm)(Sub(frm) frm.BTN_OK.PerformClick())
+        FORMMDI.MNU_ViewModelData()
+        FORMMDI.SetActiveForm(FORMInput)
+        Clipboard.Clear()
+        FORMMenus.tb_ModelDataCopy.PerformClick()
+        Dim Lines As String() = Clipboard.GetText().TrimEnd().Split(CChar(vbLf)).Select(Function(l) l.TrimEnd(CChar(vbCr))).ToArray()
+        Assert.Equal(2, Lines.Length)
+        Assert.StartsWith("Pipe" & vbTab, Lines(0))
+        Assert.Contains("1000", Lines(1).Split(CChar(vbTab)))
+        Dialogs.Answer(Of VisualOptionsForm)(Sub(f) f.BTN_Show.PerformClick())
+        FORMMDI.MNU_ViewVisualReport()
+        FORMMDI.SetActiveForm(FORMVisual)
+        Clipboard.Clear()
+        FORMMenus.tb_VR_Copy.PerformClick()
+        Assert.True(Clipboard.ContainsImage())
+        Assert.Empty(Dialogs.Messages)
+    End Sub
+
+    ' BuildCompressorLine run, the compressor and heat exchanger lines ticked on the Output
+    ' Control's General page: a compressor of fixed flow has no best efficiency point and a heat
+    ' exchanger of a specified heat rate no second stream, which the summary tables show as N/A,
+    ' and so do the lines and the file Save Output As writes.
+    <Fact>
+    Public Sub GeneralPageWritesNAWhereTheSummaryTablesShowIt()
+        BuildCompressorLine()
+        FORMMDI.MNU_AnalysisRun()
+        Dialogs.Answer(Of OutputPreferenceForm)(Sub(frm)
+                                                    For Each Row As Integer In {4, 11}
+                                                        frm.GRD_GeneralOutput.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpChecked, Row, 0, Row, 0) = C1.Win.C1FlexGrid.Classic.CellCheckedSettings.flexChecked
+                                                    Next
+                                                    frm.BTN_OK.PerformClick()
+                                                End Sub)
+        FORMMDI.MNU_AnalysisOutput()
+        Dim OutFile As String = TempFile("NA.dat")
+        Dialogs.AnswerFile(OutFile)
+        FORMMDI.MNU_FileSaveOutputToFileAs()
+        Assert.Empty(Dialogs.Messages)
+        Dim Items As List(Of String) = FORMOutput.LST_GeneralOutput.Items.Cast(Of Object).Select(Function(i) i.ToString()).ToList()
+        For Each Lines As IEnumerable(Of String) In {Items, IO.File.ReadAllLines(OutFile)}
+            Assert.Contains(Lines, Function(l) l.StartsWith("Compressor/Fan J2") AndAlso l.EndsWith("BEP Q= N/A, BEP Mass= N/A, % of BEP= N/A"))
+            Assert.Contains(Lines, Function(l) l.StartsWith("Heat Exchanger J4") AndAlso l.Contains("Heat Rate In= 2.5000 Btu/s, T Stag 2nd Inlet= N/A, T Stag 2nd Outlet= N/A"))
+        Next
+    End Sub
+
+    ' Import Excel Change Data: the AFT Transfer sheet's rows set junction 2's Fixed Flow Rate
+    ' (1701) equal to 0.1 and then to "abc". The log lists the first as made and the second as an
+    ' error; the run carries the compressor's 0.1 lbm/s through every pipe.
+    <Fact>
+    Public Sub ImportExcelChangeDataSetsTheCompressorsFixedFlow()
+        BuildCompressorLine()
+        Dim Book As String = TempFile("Changes.xlsx")
+        Dim Wb = New Microsoft.Office.Interop.Excel.Application().Workbooks.Add()
+        Dim Sheet As Microsoft.Office.Interop.Excel.Worksheet = Wb.Worksheets(1)
+        Sheet.Name = "AFT Transfer"
+        For Each Row As Object() In {New Object() {2, "0.1"}, New Object() {3, "abc"}}
+            For Each Cell As Object() In {New Object() {2, "Y"}, New Object() {3, 1}, New Object() {4, 2}, New Object() {5, 1701}, New Object() {6, 1}, New Object() {7, Row(1)}}
+                Sheet.Cells(CInt(Row(0)), CInt(Cell(0))).Value = Cell(1)
+            Next
+        Next
+        Wb.SaveAs(Book)
+        Wb.Close(False)
+        Dim Log As New List(Of String)
+        Dialogs.AnswerFile(Book)
+        Dialogs.Answer(Of InfoForm)(Sub(f)
+                                        Log.AddRange(f.LST_Info.Items.Cast(Of Object).Select(Function(i) f.LST_Info.GetItemText(i)))
+                                        f.BTN_Close.PerformClick()
+                                    End Sub)
+        FORMMDI.MNU_FileExcelImport()
+        Assert.Contains("Junction J2 Fixed Flow Rate set equal to 0.1", Log)
+        Assert.Contains("The following change was made.", Log)
+        Assert.Contains(Log, Function(l) l.Contains("row = 3, col = 7 is invalid"))
+        FORMMDI.MNU_AnalysisRun()
+        Assert.True(SolverConverged, SolverMessage)
+        For p As Integer = 1 To 4
+            Assert.Equal(0.1, PipeResults(p).Mdot, 5)
+        Next
+    End Sub
+
 End Class
