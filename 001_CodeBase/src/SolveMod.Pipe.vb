@@ -235,7 +235,7 @@ Partial Module SolveMod
     '''   P1^2 - P2^2 - 2 Pm rho g/gc dz = G^2 Pm / (rho gc) (f L/D + K + 2 ln(P1/P2)),  G = mdot / A,
     ''' with rho the density at the mean pressure Pm and f of the flow at P1, for P2 by bisection
     ''' from its largest flow, P2^2 = G^2 Pm / (rho gc) (exit Mach number 1/sqrt(k)); False when the
-    ''' flow is more. The ends' static states are those of their stagnation pressures at TIso.
+    ''' flow is more. The law's P1 and P2 are also the static pressures of the ends, at TIso.
     ''' </summary>
     Private Function IsothermalLaw(ByVal p As Integer, ByVal Mdot As Double, ByVal P0In As Double, ByVal T0In As Double, ByVal K As Double, ByRef C As MarchStepInfo, ByRef S As PipeStateInfo) As Boolean
         Dim A As Double = PipeObj(p).Area(diaChangeEnum.diaSolverReduced)
@@ -243,7 +243,7 @@ Partial Module SolveMod
         Dim P1 As Double = P0In * 144
         Dim DzL As Double = C.GDz * PipeObj(p).LengthTotalFeet
         Dim TIso As Double = C.TIso
-        Dim Rho, V, Sonic, Lo, Hi As Double
+        Dim Lo, Hi As Double
         Dim Law As Func(Of Double, Double) = Function(P2 As Double)
                                                   Dim Pm As Double = (P1 + P2) / 2
                                                   Dim Rm As Double = FluidDensity(Pm / 144, TIso)
@@ -264,8 +264,8 @@ Partial Module SolveMod
         S.P0Out = (Lo + Hi) / 2 / 144
         S.T0Out = C.TIso
         S.Q = C.MCp * (C.TIso - T0In)
-        Call StaticState(Mdot, A, P0In, C.TIso, S.PIn, S.TIn, Rho, V, S.MIn, Sonic)
-        Call StaticState(Mdot, A, S.P0Out, C.TIso, S.POut, S.TOut, Rho, V, S.MOut, Sonic)
+        S.PIn = P0In : S.TIn = C.TIso : S.MIn = Mdot / A / Math.Sqrt(C.Gamma * P1 * GC * FluidDensity(P0In, C.TIso))
+        S.POut = S.P0Out : S.TOut = C.TIso : S.MOut = Mdot / A / Math.Sqrt(C.Gamma * S.P0Out * 144 * GC * FluidDensity(S.P0Out, C.TIso))
         Return True
     End Function
 
@@ -519,16 +519,25 @@ Partial Module SolveMod
     ''' Flow Mdot (lbm/sec) of the loss element e of a junction with a "CdA (for sonic choking)"
     ''' (ElemCdA), at most its sonic flow from the upstream stagnation state P0, T0,
     '''   mdot* = CdA P0 sqrt(k gc / (Z R T0)) (2 / (k + 1))^((k + 1) / (2 (k - 1))).
-    ''' ElemChoked(e) is set when it passes that.
+    ''' ElemChoked(e) is set when it passes that. A spray discharges through the CdA of its K (A /
+    ''' K^0.5) by the compressible nozzle law to the pressure P beyond it, r = P / P0,
+    '''   mdot = CdA (2 k / (k - 1) rho0 P0 gc (r^(2/k) - r^((k + 1)/k)))^0.5,
+    ''' below the critical ratio (2 / (k + 1))^(k / (k - 1)) at that ratio (its sonic flow).
     ''' </summary>
     Private Function ChokedJctFlow(ByVal e As Integer, ByVal Pa As Double, ByVal Pb As Double, ByVal Mdot As Double) As Double
-        Dim P0, T0, K, MMax As Double
+        Dim P0, T0, K, MMax, R As Double
         ElemChoked(e) = False
         If ElemCdA(e) <= 0 Or Mdot = 0 Then Return Mdot
         P0 = Math.Max(If(Mdot > 0, Pa, Pb), 0.0001)
         T0 = NodeT(If(Mdot > 0, ElemFrom(e), ElemTo(e)))
         K = FluidGamma
         MMax = ElemCdA(e) * P0 * 144 * Math.Sqrt(K * GC * FluidDensity(P0, T0) / (P0 * 144)) * (2 / (K + 1)) ^ ((K + 1) / (2 * (K - 1)))
+        If JctObj(ElemObj(e)).JctType = JunctionTypeEnum.SPRAY And Not ElemLaw(e) Then
+            R = Math.Min(Pa, Pb) / P0
+            ElemChoked(e) = R < (2 / (K + 1)) ^ (K / (K - 1))
+            If ElemChoked(e) Then R = (2 / (K + 1)) ^ (K / (K - 1))
+            Return Math.Sign(Mdot) * ElemArea(e) / Math.Sqrt(ElemK(e)) * Math.Sqrt(2 * K / (K - 1) * FluidDensity(P0, T0) * P0 * 144 * GC * (R ^ (2 / K) - R ^ ((K + 1) / K)))
+        End If
         If Math.Abs(Mdot) <= MMax Then Return Mdot
         ElemChoked(e) = True
         Return Math.Sign(Mdot) * MMax
@@ -537,7 +546,8 @@ Partial Module SolveMod
     ''' <summary>
     ''' A junction's "CdA (for sonic choking)" (ft2, 0 when none): the CdA its solver data hold
     ''' (CdASolver: valves, check and relief valves, area changes, sprays), else the restricted
-    ''' area of its window (bends, general components, orifices, screens and venturis).
+    ''' area of its window (bends, general components, orifices, screens and venturis), and a
+    ''' spray's CdA (RestrictionArea) when it gives the spray's loss.
     ''' </summary>
     Private Function JctChokeArea(ByVal j As Integer) As Double
         With JctObj(j)
@@ -545,6 +555,8 @@ Partial Module SolveMod
             Select Case .JctType
                 Case JunctionTypeEnum.ELBOW, JunctionTypeEnum.GENCOMP, JunctionTypeEnum.ORIFICE, JunctionTypeEnum.SCREEN_LOSS, JunctionTypeEnum.VENTURI
                     Return Math.Max(CDbl(.SpecificJunctionType.RestrictedAreaSqFt), 0)
+                Case JunctionTypeEnum.SPRAY
+                    If .JSpray.LossType = 0 Then Return RestrictionArea(j)
             End Select
         End With
         Return 0

@@ -2380,15 +2380,16 @@ Module SolveMod
                 If JctNodeOut(j) <> JctNodeIn(j) Or JctNodeExit(j) > 0 Then .K = JunctionLossK(j, IsLaw)
                 'flow balance: net flow leaving the junction into its pipes is the external flow
                 Dim k As Integer
-                Dim MIn As Double = 0, MOut As Double = 0
+                Dim MIn As Double = 0, MOut As Double = 0, MTIn As Double = 0
                 For k = 1 To JctObj(j).NumberOfPipes
                     Dim pp As Integer = JctObj(j).PipeIndex(k)
                     If pp <= 0 Then Continue For
                     Dim m As Double = PipeResults(pp).Mdot
                     If PipeObj(pp).UpstreamJctIndex = j Then m = -m 'flow out of the junction counts negative
-                    If m > 0 Then
+                    'a pipe brings flow in or takes it out above the flow ElementFlow resolves, 1E-10 lbm/sec (less is no flow)
+                    If m > 0.0000000001 Then
                         MIn += m
-                        If NodeFixed(n) Then .TStagIn = If(PipeObj(pp).DownstreamJctIndex = j, PipeResults(pp).TStag2, PipeResults(pp).TStag1) 'a boundary node: the gas arriving from the pipe
+                        MTIn += m * If(PipeObj(pp).DownstreamJctIndex = j, PipeResults(pp).TStag2, PipeResults(pp).TStag1)
                         'static state at the end of the pipe entering the junction
                         If PipeObj(pp).DownstreamJctIndex = j Then
                             .PStaticIn = PipeResults(pp).PStatic2
@@ -2400,7 +2401,7 @@ Module SolveMod
                     Else
                         MOut -= m
                         'static state at the start of the pipe leaving a two-node junction
-                        If m < 0 And JctNodeOut(j) <> JctNodeIn(j) Then
+                        If m < -0.0000000001 And JctNodeOut(j) <> JctNodeIn(j) Then
                             If PipeObj(pp).UpstreamJctIndex = j Then
                                 .PStaticOut = PipeResults(pp).PStatic1
                                 .TStaticOut = PipeResults(pp).TStatic1
@@ -2411,6 +2412,8 @@ Module SolveMod
                         End If
                     End If
                 Next k
+                'a boundary node: the gas arriving from its pipes, mixed
+                If NodeFixed(n) And MIn > 0 Then .TStagIn = MTIn / MIn
                 .MdotNet = MOut - MIn
                 .MdotThru = Math.Max(MIn, MOut)
                 'a loss given as a law of the flow: the K it applied, its drop over the dynamic pressure at its inlet

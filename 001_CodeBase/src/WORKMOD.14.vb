@@ -651,6 +651,9 @@ Partial Module WORKMOD
                 ' JumpToJctIndex above 0 then makes the next pass open the junction window at that
                 ' junction. Cancel clears both indices, which ends the loop.
                 If JSF.Cancelled = False Then
+                    ' The window stores the pipe's length at elevation 0: its ends are set to its
+                    ' junctions' elevations again, as after the junction window.
+                    If SpecWindowUsageFlag = specwinUsageEnum.specwinUsageNormal Then PipeObj(JSF.CurrentPipeIndex).SetEndElevationsToJcts()
                     FORMWorkspace.WorkspacePipeIndex = 0
                     'following added 7/10/2008 to reset JctIndex to first jct because PipeSpecForm
                     'now has a jump to first junction button.

@@ -523,7 +523,7 @@ Public Class GraphOutputTests
     ' Hand (steady laminar isothermal flow at each step, TransientTests): mdot = gc pi D^4 (P1^2 -
     ' P2^2) / (256 mu R T L) = 4.3893E-5, 2.5755E-5 and 9.5252E-6 lbm/s; V = mdot R T / (P1 A), A =
     ' 7.854E-5 ft2: 5.4631, 3.5616 and 1.4819 ft/s at 0, 0.5 and 1 s; into J2 at 14.7 psia 7.4327
-    ' ft/s at 0 s, so its T Static In = 68 - V^2 / (2 cp gc J) = 68 - 55.245 / 12016 = 67.9954 F.
+    ' ft/s at 0 s, its T Static In the isothermal flow's 68 F.
     <Fact>
     Public Sub TimeSimulationShowsTheTransientTablesWithTheirDefaultColumns()
         BuildTwoPressureModel(20, 68, 1000, 0.01)
@@ -570,7 +570,7 @@ Public Class GraphOutputTests
         With FORMOutput.GRD_JunctionTransient
             Assert.Equal(7, .Rows)
             Assert.Equal("2 (0 seconds)", .TextMatrix(4, 0))
-            Assert.InRange(CDbl(.TextMatrix(4, ColumnOf(FORMOutput.GRD_JunctionTransient, "T Static In"))), 67.9954 - 0.0003, 67.9954 + 0.0003)
+            Assert.InRange(CDbl(.TextMatrix(4, ColumnOf(FORMOutput.GRD_JunctionTransient, "T Static In"))), 68 - 0.0003, 68 + 0.0003)
         End With
     End Sub
 

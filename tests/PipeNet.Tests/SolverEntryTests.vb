@@ -188,18 +188,18 @@ Public Class SolverEntryTests
         Assert.InRange(JctResults(j).PStagIn, 20.6134 - 0.001, 20.6134 + 0.001)
     End Sub
 
-    ' Valve J2 on one pipe, K 4, an exit valve to 14.7 psia: pipe 1 and the valve's loss at its
-    ' inlet density. Hand: mdot = 0.147224 lbm/s (Re 153840, f 0.01647), valve inlet 16.4975 psia,
-    ' rho1 0.08438 lbm/ft3, drop 1.7975 psid.
+    ' Valve J2 on one pipe, K 4, an exit valve (its box clicked) to 101.3529 kPa (14.7 psia): pipe
+    ' 1 and the valve's loss at its inlet density. Hand: mdot = 0.147224 lbm/s (Re 153840, f
+    ' 0.01647), valve inlet 16.4975 psia, rho1 0.08438 lbm/ft3, drop 1.7975 psid.
     <Fact>
     Public Sub ExitValveDischargesToItsExitPressure()
         Dim j As Integer = SolverTests.BuildJunctionModel(JunctionTypeEnum.VALVE, 0)
         SolverTests.SetInWindow(Of ValveForm)(j, Sub(f)
                                                      f.OPT_Loss_KConstant.Checked = True
                                                      f.TXT_Loss.Text = "4"
-                                                     f.CHK_ExitValve.Checked = True
-                                                     f.TXT_BackPressure.Text = "14.7"
-                                                     f.CMB_BackPressureUnits.Text = "psia"
+                                                     GetType(CheckBox).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.CHK_ExitValve, {EventArgs.Empty})
+                                                     f.TXT_BackPressure.Text = "101.3529"
+                                                     Change_ComboBox_ListIndex(f.CMB_BackPressureUnits, "kPa", False, False, False)
                                                      f.BTN_OK.PerformClick()
                                                  End Sub)
 
@@ -503,6 +503,155 @@ Public Class SolverEntryTests
         SolverTests.RunBy(Function(f) f.OPT_SolutionMethod_LengthMachLimits)
 
         Assert.InRange(PipeResults(1).Mdot, 0.072104 * 0.999, 0.072104 * 1.001)
+    End Sub
+
+    ' Lumped Isothermal at 200 deg. F (659.67 R), 3 ft of 0.04 ft pipe (A = 0.0012566 ft2) of
+    ' relative roughness 0.004 from 60 psia to 12 psia: the law's largest flow, where its exit
+    ' pressure is P2 = G (R T/gc)^0.5, f 0.028753 (Re 312700): mdot = 0.151339 lbm/s, the exit at
+    ' Mach 1/sqrt(k) = 0.84515, static 27.661 psia and 659.67 R, V = (R T gc)^0.5 = 1064.13 ft/s;
+    ' the inlet's static temperature the isothermal one too.
+    <Fact>
+    Public Sub LumpedIsothermalExitIsTheLawsStateAtItsTemperature()
+        BuildTwoPressureModel(60, 68, 3, 0.04)
+        JctObj(JctIndexFromTag(2)).JPresKnown.Pressure = 12
+        SetPipeInWindow(1, Sub(f)
+                               f.CMB_FrictionType.SelectedIndex = f.CMB_FrictionType.AFTListGetIndex(frictionModels.frictionRelative)
+                               f.TXT_Friction.Text = "0.004"
+                               f.BTN_OK.PerformClick()
+                           End Sub)
+        Dialogs.Answer(Of SolutionControlForm)(Sub(f)
+                                                   f.OPT_SolutionMethod_LumpedIsothermal.Checked = True
+                                                   f.TXT_IsothermalTemperature.Text = "200"
+                                                   Change_ComboBox_ListIndex(f.CMB_IsothermalTemperatureUnits, "deg. F", False, False, False)
+                                                   f.BTN_OK.PerformClick()
+                                               End Sub)
+        FORMMDI.MNU_AnalysisSolution()
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.True(SolverConverged, SolverMessage)
+        With PipeResults(1)
+            Assert.InRange(.Mdot, 0.151339 * 0.999, 0.151339 * 1.001)
+            Assert.InRange(.Mach2, 0.8451, 0.8452)
+            Assert.InRange(.PStatic2, 27.661 - 0.01, 27.661 + 0.01)
+            Assert.InRange(.Vel2, 1064.13 - 0.5, 1064.13 + 0.5)
+            Assert.InRange(.TStatic2, 659.66, 659.68)
+            Assert.InRange(.TStatic1, 659.66, 659.68)
+        End With
+    End Sub
+
+    ' Spray J2 of Cd 0.7 and 0.3 in2 (CdA 0.21 in2 = 0.0014583 ft2) at the end of 50 ft of 0.1 ft
+    ' pipe from 40 psia, discharging to 14.7 psia, below the critical ratio 0.5283: it passes its
+    ' sonic flow mdot* = CdA P0 (k gc/(R T0))^0.5 (2/2.4)^3 at its inlet's P0, where the pipe's
+    ' isothermal law at that flow arrives: mdot = 0.182959 lbm/s, P0 37.6375 psia (by CdA (2 rho
+    ' dP)^0.5 it would pass 0.26793, by the nozzle law below the critical ratio 0.17589).
+    <Fact>
+    Public Sub SprayStopsAtItsSonicFlow()
+        Dim j As Integer = SolverTests.BuildJunctionModel(JunctionTypeEnum.SPRAY, 0)
+        JctObj(JctIndexFromTag(1)).JPresKnown.Pressure = 40
+        SolverTests.SetInWindow(Of SprayForm)(j, Sub(f)
+                                                     f.OPT_Geometry_SprayNozzle.Checked = True
+                                                     f.OPT_Loss_CdSpray.Checked = True
+                                                     f.TXT_Loss.Text = "0.7"
+                                                     f.TXT_FlowArea.Text = "0.3"
+                                                     f.CMB_FlowAreaUnits.Text = "inches2"
+                                                     f.TXT_BackPressure.Text = "14.7"
+                                                     f.CMB_BackPressureUnits.Text = "psia"
+                                                     f.BTN_OK.PerformClick()
+                                                 End Sub)
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(PipeResults(1).Mdot, 0.182959 * 0.999, 0.182959 * 1.001)
+        Assert.InRange(JctResults(j).PStagIn, 37.6375 - 0.005, 37.6375 + 0.005)
+        Assert.True(JctResults(j).Choked)
+    End Sub
+
+    ' Branch J2 between pipe 1 (from 20 psia) and pipe 2 (to 14.7 psia), and pipe 3 from it to a
+    ' check valve J4 (K 2) held shut by 43.5 psia (J5) beyond pipe 4, 50 ft of 0.1 ft each, by the
+    ' default Length March with Mach Number Limits: Fanno flow in pipes 1 and 2 (f at each inlet),
+    ' mdot = 0.123637 lbm/s, J2 at P0 17.5636 psia where pipe 1 arrives at 17.2603 psia static.
+    ' Pipes 3 and 4 carry no flow: J2's inlet is pipe 1's end, J4's inlet and outlet its
+    ' stagnation pressures.
+    <Fact>
+    Public Sub JunctionInletStateIsThatOfThePipesBringingFlowIn()
+        Dim j As Integer = SolverTests.BuildJunctionModel(JunctionTypeEnum.BRANCH, 1)
+        Dim Api As New AFTAPI.AFTAPIService
+        Assert.Equal("", Api.AFTAPIAddJctByCoords(JunctionTypeEnum.CHECK_VALVE, 4, 300, 300))
+        Assert.Equal("", Api.AFTAPIAddJctByCoords(JunctionTypeEnum.PRESSURE_KNOWN, 5, 300, 500))
+        Assert.Equal("", Api.AFTAPIAddPipe(3, 2, 4))
+        Assert.Equal("", Api.AFTAPIAddPipe(4, 4, 5))
+        AutoConnectAll(False)
+        For p As Integer = 3 To 4
+            PipeObj(p).LengthUnits = "feet" : PipeObj(p).AddLengthSegment(50) : PipeObj(p).IDUnits = "feet" : PipeObj(p).ID = 0.1 : PipeObj(p).IsPipeDefined(True)
+        Next p
+        With JctObj(JctIndexFromTag(5))
+            .JPresKnown.Pressure = 43.5 : .JPresKnown.PressureUnits = "psia" : .JPresKnown.Temperature = 68 : .JPresKnown.TemperatureUnits = "deg. F" : .IsJctDefined(False, False)
+        End With
+        Dim jc As Integer = JctIndexFromTag(4)
+        SolverTests.SetInWindow(Of CheckValveForm)(jc, Sub(f)
+                                                           f.OPT_Loss_KConstant.Checked = True
+                                                           f.TXT_Loss.Text = "2"
+                                                           f.BTN_OK.PerformClick()
+                                                       End Sub)
+
+        SolverTests.RunBy(Function(f) f.OPT_SolutionMethod_LengthMachLimits)
+
+        Assert.InRange(PipeResults(1).Mdot, 0.123637 * 0.999, 0.123637 * 1.001)
+        Assert.InRange(JctResults(j).PStagIn, 17.5636 - 0.002, 17.5636 + 0.002)
+        Assert.InRange(JctResults(j).PStaticIn, 17.2603 - 0.002, 17.2603 + 0.002)
+        Assert.InRange(JctResults(jc).PStaticIn, 17.5636 - 0.002, 17.5636 + 0.002)
+        Assert.InRange(JctResults(jc).PStaticOut, 43.499, 43.501)
+    End Sub
+
+    ' Assigned pressure J2 of 14.7 psia receiving pipe 1 from J1 (20 psia, 68 deg. F) and pipes 2
+    ' and 3 from J3 and J4 (20 psia at 140 and 32 deg. F), 50 ft of 0.1 ft each, the isothermal law
+    ' at each inlet's temperature: 0.177292, 0.163600 and 0.185341 lbm/s; the gas arriving at J2,
+    ' mixed by its enthalpy (cp constant): 537.375 R (77.70 deg. F).
+    <Fact>
+    Public Sub OutflowBoundaryReceivesTheMixOfItsInflows()
+        Dim j As Integer = SolverTests.BuildJunctionModel(JunctionTypeEnum.PRESSURE_KNOWN, 2)
+        For Each Jct As String() In {New String() {"2", "14.7", "68"}, New String() {"3", "20", "140"}, New String() {"4", "20", "32"}}
+            SolverTests.SetInWindow(Of PressureJctForm)(JctIndexFromTag(CInt(Jct(0))), Sub(f)
+                                                                                          f.TXT_Pressure.Text = Jct(1)
+                                                                                          Change_ComboBox_ListIndex(f.CMB_PressureUnits, "psia", False, False, False)
+                                                                                          f.TXT_Temperature.Text = Jct(2)
+                                                                                          Change_ComboBox_ListIndex(f.CMB_TemperatureUnits, "deg. F", False, False, False)
+                                                                                          f.BTN_OK.PerformClick()
+                                                                                      End Sub)
+        Next
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(PipeResults(1).Mdot + Math.Abs(PipeResults(2).Mdot) + Math.Abs(PipeResults(3).Mdot), 0.526233 * 0.999, 0.526233 * 1.001)
+        Assert.InRange(JctResults(j).TStagIn, 537.375 - 0.02, 537.375 + 0.02)
+    End Sub
+
+    ' The model of SystemGravityScalesTheElevationTerm (J2 at 2500 ft in its window, 0.35 g), with
+    ' pipe 1's window opened and closed by its OK after J2's: the pipe keeps its ends at the
+    ' junctions' elevations, 0.056047 lbm/s (level: 0.0583).
+    <Fact>
+    Public Sub PipeWindowKeepsItsEndsAtTheJunctionElevations()
+        BuildTwoPressureModel(24, 68, 1800, 0.12)
+        JctObj(JctIndexFromTag(2)).JPresKnown.Pressure = 15
+        SolverTests.SetInWindow(Of PressureJctForm)(JctIndexFromTag(2), Sub(f)
+                                                                          f.TXT_Elevation.Text = "2500"
+                                                                          Change_ComboBox_ListIndex(f.CMB_ElevationUnits, "feet", False, False, False)
+                                                                          f.BTN_OK.PerformClick()
+                                                                      End Sub)
+        SetPipeInWindow(1, Sub(f) f.BTN_OK.PerformClick())
+        Assert.Equal(2500.0!, PipeObj(1).PipeElevationFeet(2))
+        SetSystemProperties(Sub(f)
+                                f.TXT_Gravity.Text = "0.35"
+                                f.BTN_OK.PerformClick()
+                            End Sub)
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(PipeResults(1).Mdot, 0.056047 * 0.999, 0.056047 * 1.001)
     End Sub
 
 End Class

@@ -383,8 +383,9 @@ Public Class SolverTests
     End Sub
 
     ' Spray nozzle on one pipe, Cd 0.6 of a 0.0039270 ft2 flow area (CdA 0.0023562 ft2), exit
-    ' 14.7 psia: mdot = CdA (2 rho1 gc dP)^0.5, K = (0.007854/0.0023562)^2 = 11.111 on the pipe.
-    ' Hand: mdot = 0.11895 lbm/s (Re 124290, f 0.01720), spray inlet at 17.732 psia.
+    ' 14.7 psia, by the compressible nozzle law from its inlet's P0 and T0 at r = 14.7 / P0,
+    ' mdot = CdA (2 k/(k - 1) rho0 P0 gc (r^(2/k) - r^((k+1)/k)))^0.5. Hand: mdot = 0.111892 lbm/s,
+    ' spray inlet at 17.9889 psia (r 0.8172; by CdA (2 rho1 gc dP)^0.5 0.11895 at 17.732).
     <Fact>
     Public Sub SprayDischargesToItsExitPressure()
         Dim j As Integer = BuildJunctionModel(JunctionTypeEnum.SPRAY, 0)
@@ -402,8 +403,8 @@ Public Class SolverTests
         FORMMDI.MNU_AnalysisRun()
 
         Assert.True(SolverConverged, SolverMessage)
-        Assert.InRange(PipeResults(1).Mdot, 0.11895 * 0.999, 0.11895 * 1.001)
-        Assert.InRange(JctResults(j).PStagIn, 17.732 - 0.002, 17.732 + 0.002)
+        Assert.InRange(PipeResults(1).Mdot, 0.111892 * 0.999, 0.111892 * 1.001)
+        Assert.InRange(JctResults(j).PStagIn, 17.9889 - 0.002, 17.9889 + 0.002)
         Assert.InRange(JctResults(j).PStagOut, 14.699, 14.701)
     End Sub
 

@@ -178,9 +178,9 @@ Public Class TransientTests
 
     ' A spray nozzle J3 (Cd 0.6 of 2E-6 ft2, exit 14.7 psia) fed from J1 by pipe 2 (as pipe 1).
     ' Each step: pipe 2 laminar, mdot = 1.1510E-11 (P1^2 - Pa^2) (lbf/ft2; mu = 1.2185E-5, R =
-    ' 53.353), the nozzle Pa - 14.7 psia = K (mdot/A)^2 / (2 rho_a gc) with K = (A/CdA)^2 = 4283.7
-    ' and rho_a = Pa/RT, solved by bisection on Pa: 3.5433E-5 lbm/s at 0 s, 2.2324E-5 at 0.5 s and
-    ' 8.9647E-6 at 1 s.
+    ' 53.353), the nozzle's compressible law mdot = CdA (2k/(k-1) rho_a Pa gc (r^(2/k) -
+    ' r^((k+1)/k)))^0.5, r = 14.7 psia / Pa, rho_a = Pa/RT, solved by bisection on Pa: 3.4945E-5
+    ' lbm/s at 0 s, 2.2232E-5 at 0.5 s and 8.9619E-6 at 1 s.
     <Fact>
     Public Sub TimeSimulationWithASprayRunsEachStep()
         BuildFallingPressureModel()
@@ -205,7 +205,7 @@ Public Class TransientTests
         Assert.Empty(Dialogs.Messages)
         Dim Flows() As Single = WrittenFlows(2)
         Assert.Equal(11, Flows.Length - 1)
-        For Each Hand As Double() In {New Double() {1, 0.000035433}, New Double() {6, 0.000022324}, New Double() {11, 0.0000089647}}
+        For Each Hand As Double() In {New Double() {1, 0.000034945}, New Double() {6, 0.000022232}, New Double() {11, 0.0000089619}}
             Assert.InRange(Flows(CInt(Hand(0))), Hand(1) * 0.99, Hand(1) * 1.01)
         Next
     End Sub
@@ -400,9 +400,9 @@ Public Class TransientTests
     ' - branch J4, flow 0, -1E-5, +1E-5 lbm/s at 0, 1, 2 s (68 deg. F), between pipe 3 from J1 and
     '   pipe 4 to J2: Pb^2 = (P1^2 + P2^2)/2 + q / (2 x 1.1510E-11), pipe 3: 2.1947E-5, 2.4447E-5,
     '   2.6947E-5, 2.1947E-5, 1.6947E-5;
-    ' - spray J5, Cd 0.6 of 2E-6 ft2 at 100, 50, 75 % of its CdA, fed by pipe 5: Pa - 14.7 psia =
-    '   (mdot/CdA)^2 / (2 rho_a gc), rho_a = Pa/RT, by bisection on Pa: 3.5433E-5, 3.1883E-5,
-    '   2.6120E-5, 2.9360E-5, 3.1883E-5.
+    ' - spray J5, Cd 0.6 of 2E-6 ft2 at 100, 50, 75 % of its CdA, fed by pipe 5: its compressible
+    '   nozzle law to 14.7 psia (TimeSimulationWithASprayRunsEachStep), by bisection on Pa:
+    '   3.4945E-5, 3.1075E-5, 2.4878E-5, 2.8342E-5, 3.1075E-5.
     ' (The control valve's set point table runs in the test above.)
     <Fact>
     Public Sub TankBranchAndSprayTablesSetEachStep()
@@ -456,7 +456,7 @@ Public Class TransientTests
         Dim Hand As New Dictionary(Of Integer, Double()) From {
             {2, {0.000043893, 0.000025755, 0.0000095252, 0.000017401, 0.000025755}},
             {3, {0.000021947, 0.000024447, 0.000026947, 0.000021947, 0.000016947}},
-            {5, {0.000035433, 0.000031883, 0.00002612, 0.00002936, 0.000031883}}}
+            {5, {0.000034945, 0.000031075, 0.000024878, 0.000028342, 0.000031075}}}
         For Each Pipe As Integer In Hand.Keys
             Dim Flows() As Single = WrittenFlows(Pipe)
             For i As Integer = 0 To 4
