@@ -95,10 +95,11 @@ Partial Friend Class CJctCommon
             .Text = mvarInternalType.JctTypeName
             SetGridColAlignment(LocalGrid, TextAlignEnum.CenterBottom, IntCol, 1)
             For ParamNumber = 1 To mvarInternalType.NumMDParams
-                ' Some parameters write two columns (value and units), so the grid grows by ten
-                ' whenever fewer than two unused columns remain past IntCol. Example: with 5
-                ' columns and IntCol at 3, index 4 would be the last, so Cols becomes 15.
-                If IntCol >= .Cols - 2 Then
+                ' A parameter writes up to five columns (a curve's five constants), so the grid
+                ' grows by ten whenever fewer than five unused columns remain past IntCol.
+                ' Example: with 8 columns and IntCol at 3, index 7 would be the last, so Cols
+                ' becomes 18.
+                If IntCol >= .Cols - 5 Then
                     .Cols = .Cols + 10
                 End If
                 ParamType = mvarInternalType.MDParam(ParamNumber)

@@ -420,7 +420,7 @@ Partial Friend Class CJctHeatExch
                         ClipString = ClipString & vbTab & "Downstream Pipe" & vbTab
                 End Select
             ' These four parameters all show HeatRate with its units.
-            Case 107, 108, 127, 128
+            Case PI.JunctionHeatRate_MDI, PI.JunctionHeatTDIS_MDI, PI.JunctionHeatDT_MDI, PI.JunctionHeatDH_MDI
                 If UnitsExist(HeatRateUnits) Then
                     ClipString = ClipString & vbTab & CommonStrings.ToSTR(HeatRate)
                     ClipString = ClipString & vbTab & Trim(HeatRateUnits)
@@ -428,7 +428,7 @@ Partial Friend Class CJctHeatExch
                     ' Without valid units both the value and units columns are left empty.
                     ClipString = ClipString & vbTab & vbTab
                 End If
-            Case 129
+            Case PI.JunctionHeatVariable_MDI
                 'Only used for primary heat types
                 If HexType = 12 Then
                     ClipString = ClipString & vbTab & "Yes"
@@ -436,42 +436,42 @@ Partial Friend Class CJctHeatExch
                     ' The column is kept with an empty value.
                     ClipString = ClipString & vbTab & ""
                 End If
-            Case 112
+            Case PI.JunctionHeatTranArea_MDI
                 If UnitsExist(SecondAreaUnits) Then
                     ClipString = ClipString & vbTab & CommonStrings.ToSTR(SecondArea)
                     ClipString = ClipString & vbTab & Trim(SecondAreaUnits)
                 Else
                     ClipString = ClipString & vbTab & vbTab
                 End If
-            Case 113
+            Case PI.JunctionHeatOverallU_MDI
                 If UnitsExist(SecondConvCoefficientUnits) Then
                     ClipString = ClipString & vbTab & CommonStrings.ToSTR(SecondConvCoefficient)
                     ClipString = ClipString & vbTab & Trim(SecondConvCoefficientUnits)
                 Else
                     ClipString = ClipString & vbTab & vbTab
                 End If
-            Case 109
+            Case PI.JunctionHeatFlow2_MDI
                 If UnitsExist(SecondFlowRateUnits) Then
                     ClipString = ClipString & vbTab & CommonStrings.ToSTR(SecondFlowRate)
                     ClipString = ClipString & vbTab & Trim(SecondFlowRateUnits)
                 Else
                     ClipString = ClipString & vbTab & vbTab
                 End If
-            Case 111
+            Case PI.JunctionHeatTemp2_MDI
                 If UnitsExist(SecondInletTempUnits) Then
                     ClipString = ClipString & vbTab & CommonStrings.ToSTR(SecondInletTemp)
                     ClipString = ClipString & vbTab & Trim(SecondInletTempUnits)
                 Else
                     ClipString = ClipString & vbTab & vbTab
                 End If
-            Case 110
+            Case PI.JunctionHeatCp2_MDI
                 If UnitsExist(SecondSpecificHeatUnits) Then
                     ClipString = ClipString & vbTab & CommonStrings.ToSTR(SecondSpecificHeat)
                     ClipString = ClipString & vbTab & Trim(SecondSpecificHeatUnits)
                 Else
                     ClipString = ClipString & vbTab & vbTab
                 End If
-            Case 114
+            Case PI.JunctionHeatTranFac_MDI
                 ' Dimensionless, so only one field.
                 ClipString = ClipString & vbTab & CommonStrings.ToSTR(DesignFactorHeatTransfer)
             Case MDParamEnum.JCT_MD_OPTIMIZE

@@ -2,8 +2,8 @@ Partial Friend Class CJctHeatExch
 
 	''' <summary>
 	''' Values run on from 101 (LossType 102, LossValue 103, CurveParams 104, LossConstants 105,
-	''' HexType 106 and so on), and these are the codes stored in the MD parameter list. Inserting a
-	''' member renumbers every later code.
+	''' HexType 106 and so on), and these are the codes of the Global Edit list's rows (their
+	''' RowData); the Model Data list stores PI's. Inserting a member renumbers every later code.
 	''' </summary>
 	Private Enum jctheatexchlistItems
 		jctheatexchSpecialCondition = 101
@@ -355,9 +355,10 @@ Partial Friend Class CJctHeatExch
 	End Sub
 	
 	''' <summary>
-	''' Lays out parameters as NumBefore common codes, then the six heat exchanger codes, then
-	''' NumAfter common codes, using indices from 1. For example, NumBefore 3 and NumAfter 2 give 11
-	''' entries: the exchanger codes land at 4 to 9, and CommonArray(4 to 5) moves to 10 to 11.
+	''' Lays out parameters as NumBefore common codes, then the five heat exchanger codes (the Model
+	''' Data Control's), then NumAfter common codes, using indices from 1. For example, NumBefore 3
+	''' and NumAfter 2 give 10 entries: the exchanger codes land at 4 to 8, and CommonArray(4 to 5)
+	''' moves to 9 to 10.
 	''' CommonArray must hold NumBefore + NumAfter entries from index 1.
 	''' </summary>
 	Public Sub SetMDDefaults(ByRef CommonArray() As Integer, ByRef NumBefore As Integer, ByRef NumAfter As Integer)
@@ -366,7 +367,7 @@ Partial Friend Class CJctHeatExch
 		Dim i As Integer
 		Dim NumNew As Integer
 		
-		NumNew = 6
+		NumNew = 5
 		
 		With Me
 			.mvarNumMDParameters = NumBefore + NumNew + NumAfter
@@ -375,12 +376,11 @@ Partial Friend Class CJctHeatExch
 			For i = 1 To NumBefore
 				.mvarMDParameters(i) = CommonArray(i)
 			Next i
-			.mvarMDParameters(NumBefore + 1) = jctheatexchlistItems.jctheatexchSpecialCondition
-            .mvarMDParameters(NumBefore + 2) = jctheatexchlistItems.jctheatexchHexType
-			.mvarMDParameters(NumBefore + 3) = jctheatexchlistItems.jctheatexchLossType
-			.mvarMDParameters(NumBefore + 4) = jctheatexchlistItems.jctheatexchLossValue
-			.mvarMDParameters(NumBefore + 5) = jctheatexchlistItems.jctheatexchCurveParams
-			.mvarMDParameters(NumBefore + 6) = jctheatexchlistItems.jctheatexchLossConstants
+			.mvarMDParameters(NumBefore + 1) = PI.JunctionHeatExType_MDI
+			.mvarMDParameters(NumBefore + 2) = PI.JunctionHeatLossModel_MDI
+			.mvarMDParameters(NumBefore + 3) = PI.JunctionHeatLoss_MDI
+			.mvarMDParameters(NumBefore + 4) = PI.JunctionHeatLossInd_MDI
+			.mvarMDParameters(NumBefore + 5) = PI.JunctionHeatLossConst_MDI
 			
 			'load the existing parameters AFTER the jct type params
 			For i = 1 To NumAfter

@@ -20,41 +20,50 @@ Partial Friend Class CJctValve
         OptConstraintCostReportOnly = optlevelEnum.optlevelCostReportOnly
     End Enum
 
-    ' Master-default parameter numbers of the valve data.
+    ' The same master-default parameter numbers as eMDVI, under the names read here.
     Private Enum ValveMDParamNums
-        ValveMDExitType = 101
-        ValveMDBackPressure = 102
-        ValveMDBackTemperature = 103
-        ValveMDRestrictedArea = 104
-        ValveMDLossCoefficient = 105
-        ValveMDValvePresentationStyle = 106
-        ValveMDEquivLengthLossType = 107
-        ValveMDLossFlowValue = 108
-        ValveMDLossCoeffFlowValueRed = 109
-        ValveMDLossCoeffFlowValueFlanged = 110
-        ValveMDCvKv = 111
-        ValveMDTubeThickness = 112
-        ValveMDValveOD = 113
-        ValveMDValveL = 114
-        ValveMDValveID = 115
-        ValveMDPercentOpen = 116
-        ValveMDPercentOpenVariable = 117
-        ValveMDFlowInfo = 118
-        ValveMDFlowInfo2 = 119
-        ValveMDRefDensity = 120
-        ValveMDRedLossAdjustment = 121
-        ValveMDArea = 122
-        ValveMDSource = 123
-        ValveMDTransientExitPressureYON = 124
-        ValveMDTransientTemperatureYON = 125
-        ValveMDTransientPressurePercentYON = 126
-        ValveMDTransientSpecialConditions = 127
-        ValveMDTransientRepeatedYON = 128
-        ValveMDTransientStartTimePD = 129
-        ValveMDTransientExitPressureEvent = 130
-        ValveMDTransientTemperatureEvent = 131
-        ValveMDOptimizeFlag = 132
-        ValveMDConstraintNames = 133
+        ValveMDExitType = eMDVI.CalcType
+        ValveMDBackPressure = eMDVI.ExitPressure
+        ValveMDBackTemperature = eMDVI.ExitTemperature
+        ValveMDRestrictedArea = eMDVI.CdAVal
+        ValveMDLossCoefficient = eMDVI.LossFactorMethod
+        ValveMDValvePresentationStyle = eMDVI.KLossType
+        ValveMDEquivLengthLossType = eMDVI.EquivLengthType
+        ValveMDLossFlowValue = eMDVI.LossFactor
+        ValveMDLossCoeffFlowValueRed = eMDVI.LossFactor2
+        ValveMDLossCoeffFlowValueFlanged = eMDVI.LossFactorUnits
+        ValveMDCvKv = eMDVI.LossFactorSource
+        ValveMDTubeThickness = eMDVI.Xt
+        ValveMDValveOD = eMDVI.FD
+        ValveMDValveL = eMDVI.FL
+        ValveMDValveID = eMDVI.ValveFL_Diam
+        ValveMDPercentOpen = eMDVI.PercentOpen
+        ValveMDPercentOpenVariable = eMDVI.PercentOpenDataExists
+        ValveMDFlowInfo = eMDVI.IndependentVariable
+        ValveMDFlowInfo2 = eMDVI.ConstantA
+        ValveMDRefDensity = eMDVI.ReferenceDensity
+        ValveMDRedLossAdjustment = eMDVI.ReducedPorts
+        ValveMDArea = eMDVI.BaseArea
+        ValveMDSource = eMDVI.CdASource
+        ValveMDTransientExitPressureYON = eMDVI.FirstTransient
+        ValveMDTransientTemperatureYON = eMDVI.SecondTransient
+        ValveMDTransientPressurePercentYON = eMDVI.AbsoluteTransientData
+        ValveMDTransientSpecialConditions = eMDVI.TransientSpecialCondition
+        ValveMDTransientRepeatedYON = eMDVI.RepeatTransient
+        ValveMDTransientStartTimePD = eMDVI.TransientStart
+        ValveMDTransientExitPressureEvent = eMDVI.FirstEvent
+        ValveMDTransientTemperatureEvent = eMDVI.SecondEvent
+        ValveMDOptimizeFlag = eMDVI.SizingLevel
+        ValveMDConstraintNames = eMDVI.ConstraintType
+    End Enum
+
+    ' The loss models the valve window stores in LossType (the Tags of its Loss Model options).
+    Private Enum ValveLossModel
+        Cv = 0
+        K = 1
+        ResistanceCurve = 3
+        Kv = 7
+        EquivLength = 10
     End Enum
 
     ''' <summary>
@@ -463,37 +472,34 @@ Partial Friend Class CJctValve
 				End If
 
             Case ValveMDParamNums.ValveMDLossCoefficient
-				If LossType = GlobalMod.lossTypeEnum.lossTypeCvLoss Then
+				If LossType = ValveLossModel.Cv Then
 					' A Cv or Kv label is shown only when a positive value exists.
 					If mvarUserLossValue > 0 Then
 						ClipString = ClipString & vbTab & "Cv"
 					Else
                         ClipString = ClipString & vbTab
 					End If
-				ElseIf(LossType = GlobalMod.lossTypeEnum.lossTypeKvLoss) Then
+				ElseIf(LossType = ValveLossModel.Kv) Then
 					If mvarUserLossValue > 0 Then
 						ClipString = ClipString & vbTab & "Kv"
 					Else
                         ClipString = ClipString & vbTab
 					End If
 					
-				ElseIf LossType = lossTypeEnum.lossTypeCvDarby Then 
+				ElseIf LossType = ValveLossModel.K Then 
 					If ValveSource = valveSourceEnum.valveSourceDarby3K Then
 						ClipString = ClipString & vbTab & "K Variable"
 					Else
 						ClipString = ClipString & vbTab & "K Constant"
 					End If
-				ElseIf(LossType = GlobalMod.lossTypeEnum.lossTypeEquivLength) Then
+				ElseIf(LossType = ValveLossModel.EquivLength) Then
 					If ValveSource = GlobalMod.valveSourceEnum.valveSourceEquivLength Then
 						ClipString = ClipString & vbTab & "Equivalent Length"
 					End If
 					
-				ElseIf LossType = GlobalMod.lossTypeEnum.lossTypeResistanceCurve Then 
+				ElseIf LossType = ValveLossModel.ResistanceCurve Then 
 					ClipString = ClipString & vbTab & "Resistance Curve"
 					
-				ElseIf LossType = 1 Then
-					' The valve window's K Constant.
-					ClipString = ClipString & vbTab & "K Constant"
 				End If
 			Case ValveMDParamNums.ValveMDValvePresentationStyle
 				If ValveSource = valveSourceEnum.valveSourceDarby3K Then
@@ -530,14 +536,14 @@ Partial Friend Class CJctValve
                     Else
                         ClipString = ClipString & vbTab
                     End If
-                ElseIf LossType = lossTypeEnum.lossTypeCvLoss Or LossType = lossTypeEnum.lossTypeKvLoss Then 
+                ElseIf LossType = ValveLossModel.Cv Or LossType = ValveLossModel.Kv Then 
 					If mvarUserLossValue > 0 Then
 						ClipString = ClipString & vbTab & ToSTR(mvarUserLossValue)
 					Else
 						ClipString = ClipString & vbTab & ""
 					End If
 					
-				ElseIf LossType = lossTypeEnum.lossTypeCvDarby Then 
+				ElseIf LossType = ValveLossModel.K Then 
 					' With reduced port loss, a value of zero or below shows as blank. Without it,
 					' the value is shown as it is.
 					If UseRedPortLoss = True Then
@@ -549,7 +555,7 @@ Partial Friend Class CJctValve
 					Else
 						ClipString = ClipString & vbTab & ToSTR(mvarUserLossValue)
 					End If
-				ElseIf(LossType = GlobalMod.lossTypeEnum.lossTypeResistanceCurve) Then
+				ElseIf(LossType = ValveLossModel.ResistanceCurve) Then
 					ClipString = ClipString & vbTab & "Variable"
 				Else
 					ClipString = ClipString & vbTab & ""
@@ -603,15 +609,15 @@ Partial Friend Class CJctValve
 				
             Case ValveMDParamNums.ValveMDCvKv
                 Select Case LossType
-                    Case lossTypeEnum.lossTypeCvLoss, lossTypeEnum.lossTypeKvLoss
+                    Case ValveLossModel.Cv, ValveLossModel.Kv
                         ' CvKvFromTable is an Integer, and False compares as 0. Any nonzero value
                         ' counts as taken from the table.
                         If CvKvFromTable = False Then
                             ClipString = ClipString & vbTab & "User Specified"
                         Else
-                            If LossType = GlobalMod.lossTypeEnum.lossTypeCvLoss Then
+                            If LossType = ValveLossModel.Cv Then
                                 ClipString = ClipString & vbTab & "Cv From Table"
-                            ElseIf LossType = lossTypeEnum.lossTypeKvLoss Then
+                            ElseIf LossType = ValveLossModel.Kv Then
                                 ClipString = ClipString & vbTab & "Kv From Table"
                             End If
                         End If
@@ -624,28 +630,28 @@ Partial Friend Class CJctValve
                 End Select
 
             Case ValveMDParamNums.ValveMDTubeThickness
-                If (LossType = lossTypeEnum.lossTypeCvLoss Or LossType = lossTypeEnum.lossTypeKvLoss) And XT(diaChangeEnum.diaInput) > 0 Then
+                If (LossType = ValveLossModel.Cv Or LossType = ValveLossModel.Kv) And XT(diaChangeEnum.diaInput) > 0 Then
                     ClipString = ClipString & vbTab & ToSTR(XT(diaChangeEnum.diaInput))
                 Else
                     ClipString = ClipString & vbTab
                 End If
 
             Case ValveMDParamNums.ValveMDValveOD
-                If (LossType = lossTypeEnum.lossTypeCvLoss Or LossType = lossTypeEnum.lossTypeKvLoss) And FD > 0.0# Then
+                If (LossType = ValveLossModel.Cv Or LossType = ValveLossModel.Kv) And FD > 0.0# Then
                     ClipString = ClipString & vbTab & ToSTR(FD)
                 Else
                     ClipString = ClipString & vbTab
                 End If
 
             Case ValveMDParamNums.ValveMDValveL
-                If (LossType = lossTypeEnum.lossTypeCvLoss Or LossType = lossTypeEnum.lossTypeKvLoss) And FL > 0.0# Then
+                If (LossType = ValveLossModel.Cv Or LossType = ValveLossModel.Kv) And FL > 0.0# Then
                     ClipString = ClipString & vbTab & ToSTR(FL)
                 Else
                     ClipString = ClipString & vbTab
                 End If
 
             Case ValveMDParamNums.ValveMDValveID
-                If (LossType = GlobalMod.lossTypeEnum.lossTypeCvLoss Or LossType = lossTypeEnum.lossTypeKvLoss) And UnitsExist(IDUnits) Then
+                If (LossType = ValveLossModel.Cv Or LossType = ValveLossModel.Kv) And UnitsExist(IDUnits) Then
                     ClipString = ClipString & vbTab & ToSTR(ID)
                     ClipString = ClipString & vbTab & Trim(IDUnits)
                 Else
@@ -670,7 +676,7 @@ Partial Friend Class CJctValve
 
             Case ValveMDParamNums.ValveMDFlowInfo
                 Select Case LossType
-                    Case lossTypeEnum.lossTypeCvLoss, lossTypeEnum.lossTypeKvLoss, lossTypeEnum.lossTypeCvDarby
+                    Case ValveLossModel.Cv, ValveLossModel.Kv, ValveLossModel.K, ValveLossModel.EquivLength
                         ' Four empty fields stand in for flow label, flow units, loss label and
                         ' loss units, so that later columns stay aligned.
                         ClipString = ClipString & vbTab & vbTab & vbTab & vbTab
@@ -690,7 +696,7 @@ Partial Friend Class CJctValve
 
                         If LossType = 2 Then
                             ClipString = ClipString & vbTab & "K" & vbTab & "None"
-                        ElseIf LossType = lossTypeEnum.lossTypeResistanceCurve Then
+                        ElseIf LossType = ValveLossModel.ResistanceCurve Then
                             If PressureType = 0 Then 'head loss
                                 ClipString = ClipString & vbTab & "Head Loss"
                                 ClipString = ClipString & vbTab & Trim(PressureUnits)
@@ -703,7 +709,7 @@ Partial Friend Class CJctValve
 
             Case ValveMDParamNums.ValveMDFlowInfo2
                 Select Case LossType
-                    Case lossTypeEnum.lossTypeCvLoss, lossTypeEnum.lossTypeKvLoss, lossTypeEnum.lossTypeCvDarby
+                    Case ValveLossModel.Cv, ValveLossModel.Kv, ValveLossModel.K, ValveLossModel.EquivLength
                         ' Five empty fields stand in for the five curve-fit columns.
                         ClipString = ClipString & vbTab & vbTab & vbTab & vbTab & vbTab
                     Case Else
@@ -767,6 +773,8 @@ Partial Friend Class CJctValve
                         ClipString = ClipString & vbTab & "User Specified"
                     Case GlobalMod.valveSourceEnum.valveSourceDarby3K
                         ClipString = ClipString & vbTab & "3-K (Darby)"
+                    Case GlobalMod.valveSourceEnum.valveSourceEquivLength
+                        ClipString = ClipString & vbTab & "Equivalent Length"
                 End Select
 
             Case ValveMDParamNums.ValveMDTransientExitPressureYON

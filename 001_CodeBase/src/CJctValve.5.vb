@@ -3,42 +3,42 @@ Imports C1.Win.C1FlexGrid
 
 Partial Friend Class CJctValve
 
-    ' Master-default parameter numbers of the valve data.
+    ' Master-default parameter numbers of the valve data, as the Model Data Control lists them.
     Private Enum eMDVI
-        CalcType = 101
-        ExitPressure = 102
-        ExitTemperature = 103
-        CdAVal = 104
-        LossFactorMethod = 105
-        LossFactorSource = 106
-        KLossType = 107
-        EquivLengthType = 108
-        LossFactor = 109
-        LossFactor2 = 110
-        LossFactorUnits = 111
-        Xt = 112
-        ReferenceDensity = 113
-        PercentOpen = 114
-        PercentOpenDataExists = 115
-        FD = 116
-        FL = 117
-        ValveFL_Diam = 118
-        IndependentVariable = 119
-        ConstantA = 120
-        ReducedPorts = 121
-        BaseArea = 122
-        CdASource = 123
-        FirstTransient = 124
-        SecondTransient = 125
-        FirstEvent = 126
-        SecondEvent = 127
-        AbsoluteTransientData = 128
-        TransientSpecialCondition = 129
-        RepeatTransient = 130
-        TransientStart = 131
-        SizingLevel = 132
-        ConstraintType = 133
-        VlvType = 134
+        CalcType = 106
+        ExitPressure = 107
+        ExitTemperature = 108
+        CdAVal = 109
+        LossFactorMethod = 102
+        LossFactorSource = 124
+        KLossType = 134
+        EquivLengthType = 137
+        LossFactor = 103
+        LossFactor2 = 135
+        LossFactorUnits = 136
+        Xt = 130
+        ReferenceDensity = 133
+        PercentOpen = 126
+        PercentOpenDataExists = 125
+        FD = 127
+        FL = 128
+        ValveFL_Diam = 129
+        IndependentVariable = 104
+        ConstantA = 105
+        ReducedPorts = 132
+        BaseArea = 110
+        CdASource = 111
+        FirstTransient = 116
+        SecondTransient = 117
+        FirstEvent = 122
+        SecondEvent = 123
+        AbsoluteTransientData = 118
+        TransientSpecialCondition = 119
+        RepeatTransient = 120
+        TransientStart = 121
+        SizingLevel = 112
+        ConstraintType = 113
+        VlvType = 115
     End Enum
 
     'Data Record Variables

@@ -26,6 +26,8 @@ Partial Friend Class CJctValve
             .AFTListInsert(InsertLineNum, "CdA", 109)
             InsertLineNum = InsertLineNum + 1
             .AFTListInsert(InsertLineNum, "Loss Model", 102)
+            InsertLineNum = InsertLineNum + 1
+            .AFTListInsert(InsertLineNum, "Loss Source", eMDVI.LossFactorSource)
             Select Case COMPDATA.SystemData.AltLossFactorMethod
                 Case alternateLossMethodEnum.alternateLossMethod3K
                     InsertLineNum = InsertLineNum + 1

@@ -801,32 +801,47 @@ Public Class GraphOutputTests
         Assert.Equal("J5" & vbNewLine & "Po In MxTr=18.85 psia", FORMVisual.LBL_ObjText(JctObj(JctIndexFromTag(5)).VRIndex).Text)
     End Sub
 
-    ' BuildCompressorLine's rows of the Model Data window, with Heat Rate ticked for the heat
-    ' exchangers in the Model Data Control: the valve's loss model K Constant (K 8 typed), the
-    ' exchanger's type and its 2.5 Btu/s, the compressor's type and its fixed 0.12 lbm/sec.
+    ' BuildCompressorLine's rows of the Model Data window, with Loss Source ticked for the valves
+    ' and Heat Rate and Design Factor Heat Transfer for the heat exchangers in the Model Data
+    ' Control, each cell under its own header, the default columns' too: the valve (K 8 typed) a K
+    ' Constant of Loss Factor 8 and no loss source (its window offers one to a Cv or Kv only); after
+    ' a double click on its row its window makes it the same valve as a fixed Cv of (891 d^4 /
+    ' K)^0.5 = 1.44^2 x (891 / 8)^0.5 = 21.8836, shown as Cv, User Specified, 21.8836; the
+    ' exchanger's type, its K 0, its 2.5 Btu/s and its heat transfer design factor 1; the
+    ' compressor's type and its fixed 0.12 lbm/sec.
     <Fact>
     Public Sub ModelDataRowsOfTheValveExchangerAndCompressor()
         BuildCompressorLine()
+        Dim Tick = Sub(frm As InputPreferenceForm, JctType As JunctionTypeEnum, Names() As String)
+                       frm.CMB_JunctionTypes.SelectedIndex = frm.CMB_JunctionTypes.AFTListGetIndex(JctType)
+                       Enumerable.Range(0, frm.LST_JctInputs.Items.Count).Where(Function(k) Names.Contains(frm.LST_JctInputs.GetItemText(frm.LST_JctInputs.Items(k)))).ToList().ForEach(Sub(k) frm.LST_JctInputs.SetItemChecked(k, True))
+                   End Sub
         Dialogs.Answer(Of InputPreferenceForm)(Sub(frm)
-                                                   frm.CMB_JunctionTypes.SelectedIndex = frm.CMB_JunctionTypes.AFTListGetIndex(JunctionTypeEnum.HEAT_EXCH)
-                                                   frm.LST_JctInputs.SetItemChecked(Enumerable.Range(0, frm.LST_JctInputs.Items.Count).First(Function(k) frm.LST_JctInputs.GetItemText(frm.LST_JctInputs.Items(k)) = "Heat Rate"), True)
+                                                   Tick(frm, JunctionTypeEnum.VALVE, {"Loss Source"})
+                                                   Tick(frm, JunctionTypeEnum.HEAT_EXCH, {"Heat Rate", "Design Factor Heat Transfer"})
                                                    frm.BTN_OK.PerformClick()
                                                End Sub)
         FORMMDI.MNU_ViewModelData()
         FORMMDI.SetActiveForm(FORMInput)
         Assert.Empty(Dialogs.Messages)
-        Dim Cell = Function(JctType As JunctionTypeEnum, Header As String)
-                       Dim Grid As RENVEVIAGrid = FORMInput.GRDLST_JunctionInput.Single(Function(g) CInt(g.Parent.Tag) = JctType)
-                       Return Grid.TextMatrix(1, ColumnOf(Grid, Header))
-                   End Function
-        Assert.Equal("K Constant", Cell(JunctionTypeEnum.VALVE, "Loss Model"))
-        Assert.Equal("Specified Heat Rate In Constant", Cell(JunctionTypeEnum.HEAT_EXCH, "Type"))
-        Assert.Equal("2.5", Cell(JunctionTypeEnum.HEAT_EXCH, "Heat Rate"))
-        Assert.Equal("Btu/s", Cell(JunctionTypeEnum.HEAT_EXCH, "Heat Rate Units"))
+        Dim GridOf = Function(JctType As JunctionTypeEnum) FORMInput.GRDLST_JunctionInput.Single(Function(g) CInt(g.Parent.Tag) = JctType)
+        Dim Cell = Function(JctType As JunctionTypeEnum, Header As String) GridOf(JctType).TextMatrix(1, ColumnOf(GridOf(JctType), Header))
+        Assert.Equal(New String() {"K Constant", "N/A", "8", "No"}, {"Loss Model", "Loss Source", "Loss Factor", "Open Pct. Data Exists"}.Select(Function(h) Cell(JunctionTypeEnum.VALVE, h)))
+        Assert.Equal("", Cell(JunctionTypeEnum.VALVE, "Dep. Variable Units"))
+        Assert.Equal(New String() {"Specified Heat Rate In Constant", "K Constant", "0", "2.5", "Btu/s", "1"}, {"Type", "Loss Model", "Loss Value", "Heat Rate", "Heat Rate Units", "Design Factor Heat Transfer"}.Select(Function(h) Cell(JunctionTypeEnum.HEAT_EXCH, h)))
         Assert.Equal("Yes", Cell(JunctionTypeEnum.PUMP, "Object Defined"))
         Assert.Equal("Mass Flow", Cell(JunctionTypeEnum.PUMP, "Comp./Fan Type"))
         Assert.Equal("0.12", Cell(JunctionTypeEnum.PUMP, "Design Flow Rate"))
         Assert.Equal("lbm/sec", Cell(JunctionTypeEnum.PUMP, "Design Flow Rate Units"))
+        Dialogs.Answer(Of ValveForm)(Sub(f)
+                                         f.OPT_Loss_CvConstant.Checked = True
+                                         f.TXT_Loss.Text = "21.8836"
+                                         f.BTN_OK.PerformClick()
+                                     End Sub)
+        GridOf(JunctionTypeEnum.VALVE).Row = 1
+        FORMInput.JunctionInputGrid_DoubleClick(GridOf(JunctionTypeEnum.VALVE), EventArgs.Empty)
+        Assert.Empty(Dialogs.Messages)
+        Assert.Equal(New String() {"Cv", "User Specified", "21.8836"}, {"Loss Model", "Loss Source", "Loss Factor"}.Select(Function(h) Cell(JunctionTypeEnum.VALVE, h)))
     End Sub
 
     ' Copy Data... with the Model Data window in front copies its pipe table (the 1000 ft pipe 1);
