@@ -417,7 +417,8 @@ Partial Public Class MDI_Form
     ''' Results to initial guesses, the converse of Clear Initial: each pipe's initial flow is its
     ''' mass flow and each junction's initial pressure its stagnation pressure, as the output
     ''' window shows them (at its time step after a time simulation); with the Output Control's
-    ''' Transfer Valve State ticked, each check, relief and control valve's state its state there.
+    ''' Transfer Valve State ticked, each check, relief and control valve's state its state there;
+    ''' with its Save Model When Results are Transferred ticked, the model is then saved (File, Save).
     ''' </summary>
     Public Sub MNU_EditTransfer()
         Dim Flows() As Double = Nothing
@@ -442,6 +443,7 @@ Partial Public Class MDI_Form
                 JctObj(j).PutJctState(If(States(j) = "Closed", jctstatusEnum.jctstatusClosed, jctstatusEnum.jctstatusOpen))
             End If
         Next j
+        If OutputData.SaveModel <> 0 Then MNU_FileSave()
     End Sub
 
     Public Sub MNU_EditClearInitial()

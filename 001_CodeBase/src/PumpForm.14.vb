@@ -39,7 +39,7 @@ Partial Friend Class PumpForm
 
         Load_Diameter_Units(CMB_DerateImpellerSizeUnits)
 
-        FillComboNumbers(CMB_NumPumps, 1, 40, 1, "", True)
+        FillComboNumbersValue(CMB_NumPumps, 1, 40, 1, "", True)
 
     End Sub
 

@@ -244,6 +244,7 @@ Partial Module SolveMod
                 Case JctOutputParameters.OUT_JCT_ELEV_IN : Kind = ValueKindEnum.kLength : Return z1
                 Case JctOutputParameters.OUT_JCT_ELEV_OUT : Kind = ValueKindEnum.kLength : Return z2
                 Case JctOutputParameters.OUT_JCT_K : Return .K
+                Case JctOutputParameters.OUT_JCT_DSGNFCT : Return JctObj(j).DesignFactor
                 Case JctOutputParameters.OUT_JCT_HEAT_RATE : Kind = ValueKindEnum.kHeatRate : Return .MdotThru * Cp * (.TStagOut - .TStagIn)
                 'a steady solution accumulates nothing at a junction
                 Case JctOutputParameters.OUT_JCT_MASS_FLOW_ACC, JctOutputParameters.OUT_JCT_M_THRU_ACC : Kind = ValueKindEnum.kMassFlow : Return 0
@@ -429,7 +430,7 @@ Partial Module SolveMod
                     'into the tank: the junction's net flow is the flow it passes into its pipes
                     Case tanksumOutputEnum.TanksumNetMassFlow : V = -JctValue(j, JctOutputParameters.OUT_JCT_MASS_FLOW, Kind)
                     Case tanksumOutputEnum.TanksumNetVolumeFlow : V = JctValue(j, JctOutputParameters.OUT_JCT_VOL_FLOW, Kind)
-                    Case tanksumOutputEnum.tanksumTemperature : V = JctValue(j, JctOutputParameters.OUT_JCT_TO_IN, Kind)
+                    Case tanksumOutputEnum.tanksumTemperature : V = JctValue(j, JctOutputParameters.OUT_JCT_TO_OUT, Kind)
                     Case tanksumOutputEnum.TanksumSurfaceElev : V = JctValue(j, JctOutputParameters.OUT_JCT_ELEV_IN, Kind)
                     Case tanksumOutputEnum.TanksumMassFlowAcc : V = SummaryAccValue(j, ParamID) : Kind = ValueKindEnum.kMass
                 End Select
@@ -509,6 +510,7 @@ Partial Module SolveMod
                     Case hexsumOutputEnum.hexsumMassFlowAcc : V = SummaryAccValue(j, ParamID) : Kind = ValueKindEnum.kMass
                     Case hexsumOutputEnum.hexsumHeatRateIn : V = JctValue(j, JctOutputParameters.OUT_JCT_HEAT_RATE, Kind)
                     Case hexsumOutputEnum.hexsumSecondFluidInTemp, hexsumOutputEnum.hexsumSecondFluidOutTemp : V = HexSecondStreamT(j, ParamID = hexsumOutputEnum.hexsumSecondFluidOutTemp) : Kind = ValueKindEnum.kTemperature
+                    Case hexsumOutputEnum.hexsumLMTD : V = HexLMTD(j) : Kind = ValueKindEnum.kTempDiff
                 End Select
                 V = SummaryStepValue(TransObjTypeEnum.TransObjTypeHex, j, i, ParamID, TimeStep, V)
             End If

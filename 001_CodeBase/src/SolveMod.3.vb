@@ -77,11 +77,14 @@ Partial Module SolveMod
             Call FillGeneralOutput(.LST_GeneralOutput)
             ' The junction tables: every junction on the All Junctions page (tag 0), and the junctions of
             ' each type in the model on a page of their own, tagged with the type, as the unit change and
-            ' the column drag find them.
+            ' the column drag find them; a type with no junction shown has no page.
             .TAB_All_Junctions.Tag = "0"
             .GRDLST_JunctionOutput(0).Parent = .TAB_All_Junctions : .GRDLST_JunctionOutput(0).Dock = DockStyle.Fill : .GRDLST_JunctionOutput(0).Visible = True
             For JctType As Integer = 1 To .GRDLST_JunctionOutput.Count - 1
-                If Not ShownOutputObjs(JctOutputOrder, False).Skip(1).Any(Function(j) JctObj(j).JctType = JctType) Then Continue For
+                If Not ShownOutputObjs(JctOutputOrder, False).Skip(1).Any(Function(j) JctObj(j).JctType = JctType) Then
+                    If TypeOf .GRDLST_JunctionOutput(JctType).Parent Is C1.Win.C1Command.C1DockingTabPage Then .TAB_JunctionOutput.TabPages.Remove(CType(.GRDLST_JunctionOutput(JctType).Parent, C1.Win.C1Command.C1DockingTabPage))
+                    Continue For
+                End If
                 Call FillOutputTable(.GRDLST_JunctionOutput(JctType), False, JctType)
                 ShowOnOwnPage(.TAB_JunctionOutput, .GRDLST_JunctionOutput(JctType), "TAB_Junctions" & JctType, JunctionTypeText(JctType))
                 .GRDLST_JunctionOutput(JctType).Parent.Tag = CStr(JctType)

@@ -188,28 +188,29 @@ Partial Module SolveMod
 
     ''' <summary>
     ''' The pipe transient max/min table of a time simulation: for each pipe shown (RowData its
-    ''' index) and each parameter of the Pipe Transient list six columns, the largest value over the
-    ''' written steps, its time and the pipe end the parameter is taken at, then the same for the
-    ''' smallest.
+    ''' index) and each parameter of the Pipe Transient list but the text ones (the name) six
+    ''' columns, the largest value over the written steps, its time and the pipe end the parameter
+    ''' is taken at, then the same for the smallest.
     ''' </summary>
     Private Sub FillTransientMaxMinTable(ByVal Grid As RENVEVIAGrid)
         Dim Order() As OutputDisplayStruct = OutputData.DisplayOrderPipeTrans
         Dim Objs() As Integer = ShownOutputObjs(PipeOutputOrder, True)
         Dim NumParams As Integer = If(Order Is Nothing, 0, Math.Min(OutputData.NumPipeTransParamsUsed, Order.GetUpperBound(0)))
+        Dim Numbers() As Integer = Enumerable.Range(1, NumParams).Where(Function(c) Not PipeTransOutputParams(Order(c).ParamID).TextOnlyOutput).ToArray()
         Dim Steps() As Integer = TransientOutputSteps()
         Dim Values() As Double = Nothing
 
         With Grid
-            .Rows = Objs.GetUpperBound(0) + 1 : .Cols = 6 * NumParams + 1 : .FixedRows = 1 : .FixedCols = 1
+            .Rows = Objs.GetUpperBound(0) + 1 : .Cols = 6 * Numbers.Length + 1 : .FixedRows = 1 : .FixedCols = 1
             .set_TextMatrix(0, 0, "Pipe")
             For k As Integer = 1 To Objs.GetUpperBound(0)
                 .set_TextMatrix(k, 0, ToSTR(PipeObj(Objs(k)).Number))
                 .set_RowData(k, Objs(k))
             Next k
-            For c As Integer = 1 To NumParams
+            For n As Integer = 1 To Numbers.Length
+                Dim c As Integer = Numbers(n - 1)
                 Dim Units As String = If(Order(c).OutputDisplayUnits = "None", "", Order(c).OutputDisplayUnits)
                 Dim Param As COutputParam = PipeTransOutputParams(Order(c).ParamID)
-                If Param.TextOnlyOutput Then Continue For
                 Dim Station As String = If(Param.OutputCtrlName.EndsWith("Inlet"), "Inlet", If(Param.OutputCtrlName.EndsWith("Outlet"), "Outlet", ""))
                 Dim Series(Objs.GetUpperBound(0), Steps.Length - 1) As Double
                 For s As Integer = 0 To Steps.Length - 1
@@ -219,7 +220,7 @@ Partial Module SolveMod
                     Next k
                 Next s
                 For Each MaxMin As Integer In {0, 1}
-                    Dim Col As Integer = 6 * (c - 1) + 1 + 3 * MaxMin
+                    Dim Col As Integer = 6 * (n - 1) + 1 + 3 * MaxMin
                     .set_TextMatrix(0, Col, If(MaxMin = 0, "Max ", "Min ") & Param.HeaderNoUnits & If(Len(Units) > 0, vbCrLf & "(" & Units & ")", ""))
                     .set_TextMatrix(0, Col + 1, "Time")
                     .set_TextMatrix(0, Col + 2, "Station")
@@ -233,7 +234,7 @@ Partial Module SolveMod
                         .set_TextMatrix(k, Col + 2, Station)
                     Next k
                 Next MaxMin
-            Next c
+            Next n
         End With
     End Sub
 

@@ -108,9 +108,12 @@ Partial Module SolveMod
     End Sub
 
     ''' <summary>
-    ''' Text of the text-only parameter ParamID of junction j in summary Index: its name, a valve's
-    ''' or tank's type, and a valve's state at time step TimeStep (closed without flow, a control
-    ''' valve that has failed on either side at that step failed open or closed, else open).
+    ''' Text of the text-only parameter ParamID of junction j in summary Index: its name, a valve's,
+    ''' tank's or heat exchanger's type, a heat exchanger's thermal link (the number of the one it is
+    ''' linked to), a compressor/fan's model, number and impeller as its window holds them (the
+    ''' texts of its column in the junction type's table), and a valve's state at time step TimeStep
+    ''' (closed without flow, a control valve that has failed on either side at that step failed
+    ''' open or closed, else open).
     ''' </summary>
     Private Function SummaryText(ByVal Index As Integer, ByVal j As Integer, ByVal ParamID As Integer, ByVal TimeStep As Integer) As String
         Dim Flow() As Double = Nothing
@@ -121,6 +124,13 @@ Partial Module SolveMod
         With JctObj(j)
             If IsValve And ParamID = valvesumOutputEnum.valvesumType Then Return JunctionTypeText(.JctType)
             If IsTank And ParamID = tanksumOutputEnum.TanksumType Then Return GetTankTypeText(.JTank.TankType)
+            If .JctType = JunctionTypeEnum.HEAT_EXCH And ParamID = hexsumOutputEnum.hexsumType Then Return HeatExchTypeText(.JHeatExch.HexType)
+            If .JctType = JunctionTypeEnum.HEAT_EXCH And ParamID = hexsumOutputEnum.hexsumThermalLink Then Return If(.JHeatExch.LinkThermalToHexNumber > 0, ToSTR(.JHeatExch.LinkThermalToHexNumber), "")
+            If .JctType = JunctionTypeEnum.PUMP And ParamID >= pumpsumOutputEnum.pumpsumNumPumps And ParamID <= pumpsumOutputEnum.pumpsumModel Then
+                Dim Text As String = ""
+                .JPump.FillJctTypeMDGrid(JctObj(j), Nothing, {140, 141, 102}(ParamID - pumpsumOutputEnum.pumpsumNumPumps), Text)
+                Return Mid(Text, 2)
+            End If
             If IsValve And ParamID = valvesumOutputEnum.valvesumState Then
                 Call GetValveSumOutputVars(1, {0, j}, Flow, valvesumOutputEnum.valvesumMassFlow, "", 0, False, TimeStep)
                 Call GetValveSumOutputVars(1, {0, j}, Failed, valvesumOutputEnum.valvesumState, "", 0, False, TimeStep)
@@ -262,6 +272,22 @@ Partial Module SolveMod
             End Select
         End With
         Return GetSpecialOutputFlags(3)
+    End Function
+
+    ''' <summary>
+    ''' Log mean temperature difference (deg. R) of heat exchanger j between the gas (stagnation)
+    ''' and its second stream: (dT1 - dT2) / ln(dT1 / dT2) of their differences at the two ends,
+    ''' inlet against inlet in parallel flow, else inlet against outlet (counter-flow, on which the
+    ''' cross-flow and shell and tube exchangers' LMTD is taken); N/A with no second stream.
+    ''' </summary>
+    Private Function HexLMTD(ByVal j As Integer) As Double
+        Dim T2In As Double = HexSecondStreamT(j, False)
+        Dim Parallel As Boolean = (JctObj(j).JHeatExch.HexType = HexEnum.HexParallelFlow)
+        If T2In <= GetSpecialOutputFlags(0, True) Then Return T2In
+        Dim dT1 As Double = Math.Abs(T2In - If(Parallel, JctResults(j).TStagIn, JctResults(j).TStagOut))
+        Dim dT2 As Double = Math.Abs(HexSecondStreamT(j, True) - If(Parallel, JctResults(j).TStagOut, JctResults(j).TStagIn))
+        If dT1 = dT2 Then Return dT1
+        Return (dT1 - dT2) / Math.Log(dT1 / dT2)
     End Function
 
     ''' <summary>

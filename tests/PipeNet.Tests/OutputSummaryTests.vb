@@ -451,4 +451,157 @@ Public Class OutputSummaryTests
         Assert.Equal({"5", "3 5", "5"}, Listed)
     End Sub
 
+    ' The chain model's counter-flow heat exchanger J4 with its LMTD column picked in the Output
+    ' Control: the gas 564.413 -> 746.461 deg. R against the second stream 809.67 -> 786.271 deg.
+    ' R (326.601 deg. F), end differences 63.209 and 221.858: (221.858 - 63.209) / ln(221.858 /
+    ' 63.209) = 126.354 deg. F, as Q / (U A) = 4.2118 / (60 x 2 / 3600) gives it.
+    <Fact>
+    Public Sub HeatExchangerSummaryShowsTheLMTD()
+        BuildChainModel()
+        Dialogs.Answer(Of OutputPreferenceForm)(Sub(f)
+                                                    PickColumns(f, "ot22", "Log Mean Temperature Difference")
+                                                    f.BTN_OK.PerformClick()
+                                                End Sub)
+        FORMMDI.MNU_AnalysisOutput()
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.Empty(Dialogs.Messages)
+        Assert.InRange(Cell(FORMOutput.GRDLST_Summary(OutputForm.summarygridEnum.summarygridHex), 4, "LMTD"), 126.354 - 0.05, 126.354 + 0.05)
+    End Sub
+
+    ' The chain model's tank J6 at 68 deg. F, which the gas reaches at 746.461 deg. R (286.79 deg.
+    ' F): the tank summary's Temperature (a default column) is the tank's, 68 deg. F.
+    <Fact>
+    Public Sub TankSummaryTemperatureIsTheTanks()
+        BuildChainModel()
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.Empty(Dialogs.Messages)
+        Assert.InRange(Cell(FORMOutput.GRDLST_Summary(OutputForm.summarygridEnum.summarygridTank), 6, "Temperature"), 67.999, 68.001)
+    End Sub
+
+    ' The chain model's compressor J2 given two in parallel in its window; the compressor's Model,
+    ' Number and the heat exchanger's Type columns picked in the Output Control show what the
+    ' windows hold: a fixed pressure rise, 2 in parallel, counter-flow.
+    <Fact>
+    Public Sub SummaryTextColumnsShowTheWindowsData()
+        BuildChainModel()
+        SetInWindow(Of PumpForm)(2, Sub(f)
+                                        f.OPT_MultiplePumps_Parallel.Checked = True
+                                        f.CMB_NumPumps.Text = "2"
+                                        f.BTN_OK.PerformClick()
+                                    End Sub)
+        Dialogs.Answer(Of OutputPreferenceForm)(Sub(f)
+                                                    PickColumns(f, "ot21", "Compressor/Fan Model", "Number of Compressor/Fans")
+                                                    PickColumns(f, "ot22", "Type of Heat Exchanger")
+                                                    f.BTN_OK.PerformClick()
+                                                End Sub)
+        FORMMDI.MNU_AnalysisOutput()
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.Empty(Dialogs.Messages)
+        Dim Text = Function(Grid As RENVEVIAGrid, Header As String) Grid.TextMatrix(1, Enumerable.Range(1, Grid.Cols - 1).First(Function(c) Grid.TextMatrix(0, c) = Header))
+        Assert.Equal("Fixed Pressure Rise", Text(FORMOutput.GRDLST_Summary(OutputForm.summarygridEnum.summarygridPump), "Model"))
+        Assert.Equal("2 Parallel", Text(FORMOutput.GRDLST_Summary(OutputForm.summarygridEnum.summarygridPump), "Number of Compressor/Fans"))
+        Assert.Equal("Counter-Flow", Text(FORMOutput.GRDLST_Summary(OutputForm.summarygridEnum.summarygridHex), "Type"))
+    End Sub
+
+    ' The chain model's valve J3 given a design factor of 1.4 in its window; the junction table's
+    ' Design Factor column picked in the Output Control: 1.4 for J3, 1 (the default) for J1.
+    <Fact>
+    Public Sub JunctionTableShowsTheDesignFactor()
+        BuildChainModel()
+        SetInWindow(Of ValveForm)(3, Sub(f)
+                                         f.TXT_DesignFactorJct.Text = "1.4"
+                                         f.BTN_OK.PerformClick()
+                                     End Sub)
+        Dialogs.Answer(Of OutputPreferenceForm)(Sub(f)
+                                                    PickColumns(f, "ot1", "Design Factor")
+                                                    f.BTN_OK.PerformClick()
+                                                End Sub)
+        FORMMDI.MNU_AnalysisOutput()
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.Empty(Dialogs.Messages)
+        Assert.Equal(1.4, Cell(FORMOutput.GRDLST_JunctionOutput(0), 3, "Design Factor"), 6)
+        Assert.Equal(1.0, Cell(FORMOutput.GRDLST_JunctionOutput(0), 1, "Design Factor"), 6)
+    End Sub
+
+    ' After a run of the chain model, the valve J3 unticked in the Output Control's Show Pipes/Jcts
+    ' list: All Junctions lists 1, 2, 4, 5 and 6, and the Valve page, J3's type's, is gone.
+    <Fact>
+    Public Sub HiddenJunctionsTypePageIsDropped()
+        BuildChainModel()
+        FORMMDI.MNU_AnalysisRun()
+        Assert.Contains("Valve", FORMOutput.TAB_JunctionOutput.TabPages.Cast(Of C1.Win.C1Command.C1DockingTabPage)().Select(Function(p) p.Text))
+        Dialogs.Answer(Of OutputPreferenceForm)(Sub(f)
+                                                    f.LST_ShowJcts.AFTListSetCheckedItem(JctIndexFromTag(3), False)
+                                                    f.BTN_OK.PerformClick()
+                                                End Sub)
+
+        FORMMDI.MNU_AnalysisOutput()
+
+        Assert.Empty(Dialogs.Messages)
+        Dim Grid As RENVEVIAGrid = FORMOutput.GRDLST_JunctionOutput(0)
+        Assert.Equal("1,2,4,5,6", String.Join(",", Enumerable.Range(1, Grid.Rows - 1).Select(Function(r) Grid.TextMatrix(r, 0))))
+        Assert.DoesNotContain("Valve", FORMOutput.TAB_JunctionOutput.TabPages.Cast(Of C1.Win.C1Command.C1DockingTabPage)().Select(Function(p) p.Text))
+    End Sub
+
+    ' The two-pressure model saved, Transfer Results to Initial When Done and Save Model When
+    ' Results are Transferred ticked in the Output Control, then a run: the model reopened holds
+    ' the pipe's initial flow, the run's mass flow. Hand (laminar isothermal flow, 14.8 to 14.7
+    ' psia, 1000 ft of 0.05 ft, air at 68 deg. F, mu 1.2185E-5 lbm/ft-s): mdot = gc pi D^4 (P1^2 -
+    ' P2^2) / (256 mu R T L) = 4.4004E-4 lbm/s.
+    <Fact>
+    Public Sub TransferredResultsAreSavedWithTheModel()
+        BuildTwoPressureModel()
+        Dim ModelFile As String = TempFile("Transferred.aro")
+        Dialogs.AnswerFile(ModelFile)
+        FORMMDI.MNU_FileSaveAs()
+        Dialogs.Answer(Of OutputPreferenceForm)(Sub(f)
+                                                    f.CHK_TransferToInitial.Checked = True
+                                                    f.CHK_SaveModel.Checked = True
+                                                    f.BTN_OK.PerformClick()
+                                                End Sub)
+        FORMMDI.MNU_AnalysisOutput()
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.Empty(Dialogs.Messages)
+        FORMMDI.MNU_FileNew()
+        FORMMDI.MNU_FilePrevious(1)
+        Assert.Equal("lbm/sec", PipeObj(1).InitialFlowUnits)
+        Assert.InRange(PipeObj(1).InitialFlow, 0.00044004 * 0.995, 0.00044004 * 1.005)
+    End Sub
+
+    ' A time simulation of the two-pressure model (J1 falling from 20 psia at 0 s to 16 psia at 1
+    ' s, steps of 0.5 s): the Max/Min table begins with its first number parameter's columns, none
+    ' of the six of each parameter empty; Max Vel. In 5.4631 ft/s at 0 s (pipe 0.01 ft across,
+    ' hand as in GraphOutputTests: laminar isothermal flow, mdot R T / (P1 A)).
+    <Fact>
+    Public Sub MaxMinTableHasNoEmptyColumns()
+        BuildTwoPressureModel(20, 68, 1000, 0.01)
+        With JctObj(JctIndexFromTag(1)).JPresKnown
+            .ClearAllTransientData(0)
+            .TransientData(0).AddXYData(0, 20, 1, 0, False)
+            .TransientData(0).AddXYData(1, 16, 1, 0, False)
+            .TransientData(0).YUnits(1) = "psia"
+        End With
+        XTSEnabled = True
+        TransientTests.SetTimes(0.5, 1)
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.Empty(Dialogs.Messages)
+        With FORMOutput.GRD_TransientPipeMaxMin
+            Assert.All(Enumerable.Range(1, .Cols - 1).Select(Function(c) .TextMatrix(0, c)), Sub(h) Assert.NotEqual("", h))
+            Dim Col As Integer = Enumerable.Range(1, .Cols - 1).First(Function(c) .TextMatrix(0, c).StartsWith("Max Vel. In"))
+            Assert.InRange(CDbl(.TextMatrix(1, Col)), 5.4631 * 0.99, 5.4631 * 1.01)
+        End With
+    End Sub
+
 End Class
