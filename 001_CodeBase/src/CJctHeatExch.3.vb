@@ -419,13 +419,21 @@ Partial Friend Class CJctHeatExch
                     Case 1
                         ClipString = ClipString & vbTab & "Downstream Pipe" & vbTab
                 End Select
-            ' These four parameters all show HeatRate with its units.
+            ' HeatRate with its units shows under the one of these four quantities the type
+            ' specifies (as the exchanger window holds it); the other three are left empty.
             Case PI.JunctionHeatRate_MDI, PI.JunctionHeatTDIS_MDI, PI.JunctionHeatDT_MDI, PI.JunctionHeatDH_MDI
-                If UnitsExist(HeatRateUnits) Then
+                Select Case HexType
+                    Case HexEnum.HexHeatInConstant : i = PI.JunctionHeatRate_MDI
+                    Case HexEnum.HexControlledDischargeTempStatic, HexEnum.HexControlledDischargeTempStag : i = PI.JunctionHeatTDIS_MDI
+                    Case HexEnum.HexTemperatureStagRise : i = PI.JunctionHeatDT_MDI
+                    Case HexEnum.HexEnthalpyStagRise : i = PI.JunctionHeatDH_MDI
+                End Select
+                If UnitsExist(HeatRateUnits) And i = ParamNum Then
                     ClipString = ClipString & vbTab & CommonStrings.ToSTR(HeatRate)
                     ClipString = ClipString & vbTab & Trim(HeatRateUnits)
                 Else
-                    ' Without valid units both the value and units columns are left empty.
+                    ' Without valid units, or for another quantity, both the value and units
+                    ' columns are left empty.
                     ClipString = ClipString & vbTab & vbTab
                 End If
             Case PI.JunctionHeatVariable_MDI

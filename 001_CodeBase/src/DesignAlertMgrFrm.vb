@@ -1219,11 +1219,11 @@ Public Class DesignAlertMgrFrm
             End Select
         End If
     End Sub
-    ''' <summary>The number of valves in the valve summary, whose rows GetMSRowIndexForSummary gives.</summary>
+    ''' <summary>The number of valves the valve summary can list (GetMSRowIndexForSummary's, those hidden in output too, as the list holds them).</summary>
     Private Function NumberOfSummaryValves() As Integer
         Dim NumRows As Integer
         Dim Rows() As Integer = Nothing
-        Call GetMSRowIndexForSummary(OutputForm.summarygridEnum.summarygridValve, NumRows, Rows)
+        Call GetMSRowIndexForSummary(OutputForm.summarygridEnum.summarygridValve, NumRows, Rows, False)
         Return NumRows
     End Function
     Private Sub FillObjList(ByVal LocalObjType As COMPDATA.objtypesEnum)

@@ -1067,9 +1067,11 @@ Partial Module OUTPUT
     ''' each row, in junction order. This version keeps the current scenario's results only, so the
     ''' rows are that scenario's junctions of the grid's kind (pumps, valves as the transient file
     ''' counts them, heat exchangers, tanks; every junction for the junction change and balance
-    ''' grids); the transient grids list the same junctions as their steady ones.
+    ''' grids) shown in output (ticked in the output control's Show Pipes/Jcts list, as the junction
+    ''' tables list them; all of them with ShownOnly False); the transient grids list the same
+    ''' junctions as their steady ones.
     ''' </summary>
-    Public Sub GetMSRowIndexForSummary(ByVal SummaryGrid As Integer, ByRef NumRows As Integer, ByRef RowIndex() As Integer)
+    Public Sub GetMSRowIndexForSummary(ByVal SummaryGrid As Integer, ByRef NumRows As Integer, ByRef RowIndex() As Integer, Optional ByVal ShownOnly As Boolean = True)
         Dim J As Integer
         Dim Rows As New List(Of Integer)
         For J = 1 To MaxJctIndex
@@ -1092,7 +1094,7 @@ Partial Module OUTPUT
                 Case Else
                     InGrid = True
             End Select
-            If InGrid Then Rows.Add(J)
+            If InGrid And (JctObj(J).ShowInOutput <> 0 Or Not ShownOnly) Then Rows.Add(J)
         Next J
 
         NumRows = Rows.Count

@@ -302,7 +302,7 @@ Partial Module SolveMod
     ''' of the summaries takes its rate (a compressor's volumetric and mass flow and its overall,
     ''' ideal, shaft and motor input power, a valve's volumetric and mass flow, a heat exchanger's
     ''' mass flow, a tank's net mass flow into it) integrated from the start time by the trapezoid
-    ''' rule over the time steps.
+    ''' rule over the time steps; the hidden junctions' too, whose rows Show Pipes/Jcts may bring back.
     ''' </summary>
     Private Sub AccumulateSummaries(ByVal FirstStep As Boolean)
         Dim Acc() As Integer = {pumpsumOutputEnum.pumpsumVolumeFlowAcc, pumpsumOutputEnum.pumpsumMassFlowAcc, pumpsumOutputEnum.pumpsumOverallPowerAcc, pumpsumOutputEnum.pumpsumIdealPowerAcc, pumpsumOutputEnum.pumpsumShaftPowerAcc, pumpsumOutputEnum.pumpsumMotorPowerAcc,
@@ -320,7 +320,7 @@ Partial Module SolveMod
             ReDim SumAccRates(MaxJctIndex, pumpsumOutputEnum.pumpsumMotorPowerAcc)
         End If
         For k As Integer = 0 To Acc.Length - 1
-            Call GetMSRowIndexForSummary(Grids(k), NumObjs, Objs)
+            Call GetMSRowIndexForSummary(Grids(k), NumObjs, Objs, False)
             If NumObjs = 0 Then Continue For
             Call GetSummaryOutputVars(Grids(k), NumObjs, Objs, Values, Rate(k), "", -1)
             For i As Integer = 1 To NumObjs

@@ -604,4 +604,66 @@ Public Class OutputSummaryTests
         End With
     End Sub
 
+    ' Two heat exchangers in a line, each typed in its window: J2 a Specified Heat Rate In of 2.5
+    ' Btu/s, J3 a Controlled Temperature Rise of 30 deg. F. With Heat Rate, Discharge Temperature,
+    ' Temperature Rise and Enthalpy Rise ticked for the heat exchangers in the Model Data Control,
+    ' each row shows its value and units under its own quantity and blank cells under the others.
+    <Fact>
+    Public Sub ModelDataShowsEachExchangersValueUnderItsOwnQuantity()
+        BuildLine({JunctionTypeEnum.PRESSURE_KNOWN, JunctionTypeEnum.HEAT_EXCH, JunctionTypeEnum.HEAT_EXCH, JunctionTypeEnum.PRESSURE_KNOWN}, {20, 20, 20})
+        SetInWindow(Of HexForm)(2, Sub(f)
+                                       f.TXT_Thermal_HeatFlowIn.Text = "2.5"
+                                       f.CMB_ThermalUnits_HeatFlowIn.Text = "Btu/s"
+                                       f.BTN_OK.PerformClick()
+                                   End Sub)
+        SetInWindow(Of HexForm)(3, Sub(f)
+                                       f.CMB_HeatExchangerType.SelectedIndex = f.CMB_HeatExchangerType.AFTListGetIndex(HexEnum.HexTemperatureStagRise)
+                                       f.TXT_Thermal_ControlledOutletTemperature.Text = "30"
+                                       f.CMB_ThermalUnits_ControlledOutletTemperature.Text = "deg. F"
+                                       f.BTN_OK.PerformClick()
+                                   End Sub)
+        Dim Headers() As String = {"Heat Rate", "Heat Rate Units", "Discharge Temperature", "Discharge Temperature Units", "Temperature Rise", "Temperature Rise Units", "Enthalpy Rise", "Enthalpy Rise Units"}
+        Dialogs.Answer(Of InputPreferenceForm)(Sub(f)
+                                                   f.CMB_JunctionTypes.SelectedIndex = f.CMB_JunctionTypes.AFTListGetIndex(JunctionTypeEnum.HEAT_EXCH)
+                                                   For k As Integer = 0 To f.LST_JctInputs.Items.Count - 1
+                                                       If Headers.Contains(f.LST_JctInputs.GetItemText(f.LST_JctInputs.Items(k))) Then f.LST_JctInputs.SetItemChecked(k, True)
+                                                   Next
+                                                   f.BTN_OK.PerformClick()
+                                               End Sub)
+
+        FORMMDI.MNU_ViewModelData()
+        FORMMDI.SetActiveForm(FORMInput)
+
+        Assert.Empty(Dialogs.Messages)
+        Dim Grid As RENVEVIAGrid = FORMInput.GRDLST_JunctionInput.Single(Function(g) CInt(g.Parent.Tag) = JunctionTypeEnum.HEAT_EXCH)
+        Dim Cells = Function(Tag As Integer) Headers.Select(Function(h) Grid.TextMatrix(Enumerable.Range(1, Grid.Rows - 1).First(Function(r) Grid.TextMatrix(r, 0) = CStr(Tag)), Enumerable.Range(1, Grid.Cols - 1).First(Function(c) Grid.TextMatrix(0, c).Replace(vbCrLf, " ") = h)))
+        Assert.Equal({"2.5", "Btu/s", "", "", "", "", "", ""}, Cells(2))
+        Assert.Equal({"", "", "", "", "30", "deg. F", "", ""}, Cells(3))
+    End Sub
+
+    ' The chain model with the compressor J2, the valve J3, the heat exchanger J4 and the tank J6
+    ' unticked in the Output Control's Show Pipes/Jcts list, then run: the Valve Summary lists the
+    ' PRV J5 alone, and the Compressor/Fan, Heat Exchanger and Tank Summary pages are gone, as the
+    ' junction table lists 1 and 5.
+    <Fact>
+    Public Sub HiddenJunctionsLeaveTheSummaries()
+        BuildChainModel()
+        Dialogs.Answer(Of OutputPreferenceForm)(Sub(f)
+                                                    For Each Tag As Integer In {2, 3, 4, 6}
+                                                        f.LST_ShowJcts.AFTListSetCheckedItem(JctIndexFromTag(Tag), False)
+                                                    Next
+                                                    f.BTN_OK.PerformClick()
+                                                End Sub)
+        FORMMDI.MNU_AnalysisOutput()
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.Empty(Dialogs.Messages)
+        Dim Numbers = Function(Grid As RENVEVIAGrid) String.Join(",", Enumerable.Range(1, Grid.Rows - 1).Select(Function(r) Grid.TextMatrix(r, 0)))
+        Assert.Equal("1,5", Numbers(FORMOutput.GRDLST_JunctionOutput(0)))
+        Assert.Equal("5", Numbers(FORMOutput.GRDLST_Summary(OutputForm.summarygridEnum.summarygridValve)))
+        Assert.Equal({"Valve Summary"}, FORMOutput.TAB_JunctionOutput.TabPages.Cast(Of C1.Win.C1Command.C1DockingTabPage)().Select(Function(p) p.Text).Where(Function(p) p.EndsWith("Summary")))
+    End Sub
+
 End Class
