@@ -79,6 +79,8 @@ Partial Module WORKMOD
 
         '***** UNDO/REDO CODE *****
         '=========================
+        ' ProcessClipStr takes the text up as it reads it; the whole text is kept for the undo.
+        undoStringTmp = clipstr
         ProcessClipStr(clipstr, Width, wrkspace, offset)
 
         '============================
@@ -272,8 +274,8 @@ Partial Module WORKMOD
         Next
 
         ' The pasted clipboard text is kept with the workspace along with the EditPasteCopy flag
-        ' set below.
-        FORMWorkspace.UndoString = clipstr
+        ' set below: its counts tell the undo which objects to take away.
+        FORMWorkspace.UndoString = undoStringTmp
         ' The selection arrays must be rebuilt before the NumberSelected counts are tested below.
         SetSelectedArrays()
         FORMWorkspace.UndoFlag = editEnum.EditPasteCopy
@@ -576,6 +578,7 @@ Partial Module WORKMOD
                     WorkspaceUndoCut(FORMWorkspace.DiagramWS)
                 Case editEnum.EditPasteCut, editEnum.EditPasteCopy
                     ' Delete all new objects
+                    SelectUndoStringObjects()
                     WorkspaceUndoPaste()
                 Case editEnum.EditDeleted
                     WorkspaceUndoDelete(FORMWorkspace.DiagramWS)
@@ -594,6 +597,8 @@ Partial Module WORKMOD
             ' Redo
             Select Case FORMWorkspace.UndoFlag
                 Case editEnum.EditCut
+                    ' The objects the undo of the cut brought back, not what is selected now.
+                    SelectUndoStringObjects()
                     WorkspaceCut(True)
                 Case editEnum.EditPasteCut
                     ' Redo pastes the clipboard again with no offset, so objects return to the
@@ -602,24 +607,9 @@ Partial Module WORKMOD
                 Case editEnum.EditPasteCopy
                     WorkspacePasteCopy(wrkspace, ProcessClipStrOffsetEnum.none, 0)
                 Case editEnum.EditDeleted
-                    ' The undo brought the deleted objects back last in their lists, as many of
-                    ' each as the counts of the undo text give (WorkspaceUndoDelete): those, not
-                    ' what is selected now, are selected and deleted again.
-                    Dim UndoLines() As String = FORMWorkspace.UndoString.Split({vbCrLf}, StringSplitOptions.None)
-                    Dim NumJcts As Integer = CInteger(Mid(UndoLines(0), Len("NumberOfJunctions") + 2))
-                    Dim NumPipes As Integer = CInteger(Mid(UndoLines(NumJcts + 1), Len("NumberOfPipes") + 2))
-                    Dim NumAnnotations As Integer = CInteger(Mid(UndoLines(NumJcts + NumPipes + 2), Len("NumberOfAnnotations") + 2))
-                    NoItemsSelected(False)
-                    For i As Integer = MaxJctIndex - NumJcts + 1 To MaxJctIndex
-                        JctObj(i).Selected = True
-                    Next i
-                    For i As Integer = MaxPipeIndex - NumPipes + 1 To MaxPipeIndex
-                        PipeObj(i).Selected = True
-                    Next i
-                    For i As Integer = AnnotationMgr.NumAnnotations - NumAnnotations + 1 To AnnotationMgr.NumAnnotations
-                        AnnotationMgr.Annotation(i).Selected = True
-                    Next i
-                    SetSelectedArrays()
+                    ' The undo brought the deleted objects back (WorkspaceUndoDelete): those, not
+                    ' what is selected now, are deleted again.
+                    SelectUndoStringObjects()
                     WorkspaceDelete(True)
                 Case editEnum.EditDuplicate
                     WorkspaceUndoDelete(wrkspace)
@@ -645,6 +635,28 @@ Partial Module WORKMOD
         End If
         ' try to update the edit menus
         UpdateEditMenus()
+    End Sub
+
+    ''' <summary>
+    ''' Selects the objects last in their lists, as many of each as the counts of the undo text give:
+    ''' those that a paste added or an undo of a delete or cut brought back.
+    ''' </summary>
+    Private Sub SelectUndoStringObjects()
+        Dim UndoLines() As String = FORMWorkspace.UndoString.Split({vbCrLf}, StringSplitOptions.None)
+        Dim NumJcts As Integer = CInteger(Mid(UndoLines(0), Len("NumberOfJunctions") + 2))
+        Dim NumPipes As Integer = CInteger(Mid(UndoLines(NumJcts + 1), Len("NumberOfPipes") + 2))
+        Dim NumAnnotations As Integer = CInteger(Mid(UndoLines(NumJcts + NumPipes + 2), Len("NumberOfAnnotations") + 2))
+        NoItemsSelected(False)
+        For i As Integer = MaxJctIndex - NumJcts + 1 To MaxJctIndex
+            JctObj(i).Selected = True
+        Next i
+        For i As Integer = MaxPipeIndex - NumPipes + 1 To MaxPipeIndex
+            PipeObj(i).Selected = True
+        Next i
+        For i As Integer = AnnotationMgr.NumAnnotations - NumAnnotations + 1 To AnnotationMgr.NumAnnotations
+            AnnotationMgr.Annotation(i).Selected = True
+        Next i
+        SetSelectedArrays()
     End Sub
 
     Private Sub WorkspaceUndoCut(ByVal wrkspace As AFTDiagram)
@@ -678,7 +690,8 @@ Partial Module WORKMOD
         Else
             ' clear the clipbrd only if successful paste
             My.Computer.Clipboard.Clear()
-            FORMWorkspace.UndoString = " "
+            ' The cut's text stays the undo text (WorkspaceCut): its counts tell a redo which
+            ' objects to cut again.
             FORMWorkspace.UndoFlag = editEnum.EditCut
 
             ' Add back in objects to workspace. For paste use lower left. For paste copy

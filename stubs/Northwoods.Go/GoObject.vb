@@ -189,7 +189,10 @@ Namespace Northwoods.Go
             End Get
         End Property
 
-        ''' <summary>The nearest enclosing node (or this object when it is one).</summary>
+        ''' <summary>
+        ''' The nearest enclosing node (or this object when it is one), else the top-level object: a
+        ''' link's real link and labels give their labeled link.
+        ''' </summary>
         Public ReadOnly Property ParentNode As GoObject
             Get
                 Dim o As GoObject = Me
@@ -197,7 +200,7 @@ Namespace Northwoods.Go
                     If TypeOf o Is GoNode Then Return o
                     o = o.mParent
                 End While
-                Return Nothing
+                Return TopLevelObject
             End Get
         End Property
 

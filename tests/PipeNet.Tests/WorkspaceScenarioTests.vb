@@ -658,4 +658,59 @@ Public Class WorkspaceScenarioTests
         End With
     End Sub
 
+    ' A double-click on P2, between J2 and J3, opens P2's window (a length of 450 ft, OK, becomes
+    ' P2's), and one on J2 J2's window.
+    <Fact>
+    Public Sub DoubleClickOpensThePipesWindow()
+        BuildFourJunctionModel(100)
+        Dialogs.Answer(Of PipeForm)(Sub(f)
+                                        f.TXT_Length.Text = "450"
+                                        f.BTN_OK.PerformClick()
+                                    End Sub)
+        DoubleClick(New Drawing.PointF(JctCentre(2).X, (JctCentre(2).Y + JctCentre(3).Y) / 2))
+        Assert.Equal(450.0!, PipeObj(PipeIndexFromTag(2)).LengthTotal)
+        Dim Opened As Integer
+        Dialogs.Answer(Of BranchForm)(Sub(f)
+                                          Opened = FORMWorkspace.WorkspaceJctIndex
+                                          f.BTN_Cancel.PerformClick()
+                                      End Sub)
+        DoubleClick(JctCentre(2))
+        Assert.Equal(JctIndexFromTag(2), Opened)
+    End Sub
+
+    ''' <summary>A double-click on the workspace at a document point, as the view is given it.</summary>
+    Private Shared Sub DoubleClick(ByVal At As Drawing.PointF)
+        Click(At)
+        Dim Point As Drawing.Point = FORMWorkspace.DiagramWS.ConvertDocToView(At)
+        GetType(Control).GetMethod("OnMouseDown", Hidden).Invoke(FORMWorkspace.DiagramWS, New Object() {New MouseEventArgs(MouseButtons.Left, 2, Point.X, Point.Y, 0)})
+        Mouse("Up", At)
+    End Sub
+
+    ' P1 copied and pasted as P4; with P3 then clicked, Edit, Undo Paste takes P4 away, not P3. P2
+    ' cut and brought back by Edit, Undo; with P1 then clicked, Edit, Redo Cut cuts P2 again, not P1.
+    <Fact>
+    Public Sub UndoPasteAndRedoCutActOnWhatThePasteAndCutConcerned()
+        BuildFourJunctionModel(100)
+        Dim OnP1 As New Drawing.PointF((JctCentre(1).X + JctCentre(2).X) / 2, JctCentre(1).Y)
+        Dim OnP3 As New Drawing.PointF((JctCentre(3).X + JctCentre(4).X) / 2, JctCentre(3).Y)
+        Dim Pipes As Func(Of Integer()) = Function() Enumerable.Range(1, MaxPipeIndex).Select(Function(p) PipeObj(p).Number).ToArray()
+        Click(OnP1)
+        ClickCommand(FORMMenus.tb_Edit_Copy)
+        ClickCommand(FORMMenus.tb_Edit_Paste)
+        Assert.Equal({1, 2, 3, 4}, Pipes())
+        Click(OnP3)
+        Assert.Equal("&Undo Paste", FORMMenus.tb_Edit_Undo.Text)
+        ClickCommand(FORMMenus.tb_Edit_Undo)
+        Assert.Equal({1, 2, 3}, Pipes())
+
+        Click(New Drawing.PointF(JctCentre(2).X, (JctCentre(2).Y + JctCentre(3).Y) / 2))
+        ClickCommand(FORMMenus.tb_Edit_Cut)
+        ClickCommand(FORMMenus.tb_Edit_Undo)
+        Assert.Equal({1, 3, 2}, Pipes())
+        Click(OnP1)
+        Assert.Equal("&Redo Cut", FORMMenus.tb_Edit_Undo.Text)
+        ClickCommand(FORMMenus.tb_Edit_Undo)
+        Assert.Equal({1, 3}, Pipes())
+    End Sub
+
 End Class
