@@ -58,7 +58,9 @@ Partial Module SolveMod
     ''' (psia), T0Up (deg. R) to its other end at PDown (psia), Reverse when that is against the
     ''' pipe's direction: the flow at which its solution (PipeState) reaches PDown, by regula falsi
     ''' (Illinois) and bisection from Guess; or, when the largest flow the pipe passes still
-    ''' reaches PDown with pressure to spare, that flow (Choked).
+    ''' reaches PDown with pressure to spare, that flow (Choked), unless the pipe spares as much at
+    ''' half that flow as at a quarter: it loses no pressure with flow and passes CV_CONDUCTANCE
+    ''' times its spare when that is less.
     ''' </summary>
     Private Function PipeFlow(ByVal p As Integer, ByVal P0Up As Double, ByVal T0Up As Double, ByVal PDown As Double, ByVal Reverse As Boolean, ByVal Guess As Double, ByRef Choked As Boolean) As Double
         Dim S As PipeStateInfo
@@ -99,6 +101,11 @@ Partial Module SolveMod
             End If
         Next i
         If HiPasses Then Return MLo + (MHi - MLo) * GLo / (GLo - GHi)
+        'a pipe that keeps its outlet pressure at every flow (no friction or fittings) is a steep line about it below that flow, as a lossless valve
+        If PipeState(p, MLo / 4, P0Up, T0Up, Reverse, S) AndAlso CV_CONDUCTANCE * (S.P0Out - PDown) < MLo Then
+            Gm = S.P0Out - PDown
+            If PipeState(p, MLo / 2, P0Up, T0Up, Reverse, S) AndAlso S.P0Out - PDown >= Gm - 0.000000001 * P0Up Then Return CV_CONDUCTANCE * Gm
+        End If
         Choked = True
         Return MLo
     End Function

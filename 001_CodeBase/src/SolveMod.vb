@@ -197,8 +197,8 @@ Module SolveMod
     Private ElemArea() As Double
     Private ElemMdot() As Double
     Private ElemFf() As Double
-    Private ElemState() As Integer 'control or relief valve state that the element's end pressures call for (ControlValveFlow, ReliefValveFlow)
-    Private ElemHeld() As Integer 'relief valve: the state it is held in, 0 closed (at the start), 1 holding its set pressure, 2 fully open (ReliefValveFlow)
+    Private ElemState() As Integer 'control, relief or check valve state that the element's end pressures call for (ControlValveFlow, ReliefValveFlow, ElementFlow)
+    Private ElemHeld() As Integer 'relief valve: the state it is held in, 0 closed (at the start), 1 holding its set pressure, 2 fully open (ReliefValveFlow); check valve: 0 open (at the start), 1 closed
     Private ElemCdA() As Double 'junction loss: its CdA for sonic choking, ft2 (JctChokeArea)
     Private ElemChoked() As Boolean 'pipe or junction loss passing its sonic flow at its last flow (PipeFlow, ChokedJctFlow)
     Private PipeElem() As Integer
@@ -1315,9 +1315,9 @@ Module SolveMod
     ''' place of (g/gc) dz). A junction loss uses
     ''' dP = K G^2 / (2 rho_up gc), or its pressure drop law (LawFlow); a pump gives its flow by
     ''' PumpFlow, a control valve by ControlValveFlow and a relief valve by ReliefValveFlow from
-    ''' the flow of its fully open loss (a steep line when it has none); a check valve passes no
-    ''' reverse flow; a tee or wye leg is a steep line about its loss (ElemOffset). A junction loss
-    ''' passes at most the sonic flow of its CdA (ChokedJctFlow).
+    ''' the flow of its fully open loss (a steep line when it has none); a check valve held closed
+    ''' (ElemHeld) passes none; a tee or wye leg is a steep line about its loss (ElemOffset). A
+    ''' junction loss passes at most the sonic flow of its CdA (ChokedJctFlow).
     ''' </summary>
     Private Function ElementFlow(ByVal e As Integer, ByVal Pa As Double, ByVal Pb As Double, ByRef Ff As Double) As Double
         Dim PaF, PbF, PmF, S, Tup, Mdot, D, A, RhoUp As Double
@@ -1345,8 +1345,11 @@ Module SolveMod
                 RhoUp = FluidDensity(PbF / 144, Tup)
                 Mdot = -A * Math.Sqrt(2 * RhoUp * GC * (PbF - PaF) / ElemK(e))
             End If
-            'a check valve passes no flow against its direction unless its special condition holds it open
-            If Mdot < 0 AndAlso JctObj(ElemObj(e)).JctType = JunctionTypeEnum.CHECK_VALVE AndAlso JctObj(ElemObj(e)).SpecialConditionSolver <> 2 Then Mdot = 0
+            'a check valve (unless its special condition holds it open) is held open or closed as a relief valve; these pressures call for closed against its direction
+            If JctObj(ElemObj(e)).JctType = JunctionTypeEnum.CHECK_VALVE AndAlso JctObj(ElemObj(e)).SpecialConditionSolver <> 2 Then
+                ElemState(e) = If(Mdot < 0, 1, 0)
+                If ElemHeld(e) = 1 Then Mdot = 0
+            End If
             If ElemKind(e) = 4 Then Mdot = ControlValveFlow(e, Pa, Pb, Mdot)
             If ElemKind(e) = 5 Then Mdot = ReliefValveFlow(e, Pa, Pb, Mdot)
             Return ChokedJctFlow(e, Pa, Pb, Mdot)
@@ -1791,15 +1794,16 @@ Module SolveMod
     ''' updated by an energy balance. Converged when the largest relative pressure change is
     ''' within the pressure tolerance and the largest node imbalance, relative to the flow through
     ''' the node (or to 1E-10 lbm/sec over the tolerance, the flow ElementFlow resolves, when that
-    ''' is larger), is within the flow tolerance (SolutionData), and every control and relief valve
-    ''' is in the state that the converged pressures call for (ElemState; else it goes on in that
-    ''' state).
+    ''' is larger), is within the flow tolerance (SolutionData), and every control, relief and
+    ''' check valve is in the state that the converged pressures call for (ElemState; else it goes
+    ''' on in that state).
     ''' The Solution Control's tolerances decide it: by each tolerance's type (absolute, relative,
     ''' either or both) the largest pressure change, node imbalance (an absolute flow tolerance in
     ''' volume flow units at each node's density) and change of a node's stagnation temperature
     ''' (absolute as the enthalpy change cp dT) within the absolute and relative tolerances. With
     ''' fixed relaxation the pressure step is relaxed by the pressure relaxation and the flows move
-    ''' by the flow relaxation of their change; the pressures and temperatures stay within the
+    ''' by the flow relaxation of their change, the imbalance and the pressure change judged those
+    ''' of the unrelaxed flows and step; the pressures and temperatures stay within the
     ''' limits given. The march methods, asked to, start from the Lumped Adiabatic solution.
     ''' An assigned pressure given as static takes the stagnation pressure of its pipe's last flow
     ''' in each iteration (UpdateStaticPressures), its change counted as a pressure change.
@@ -1863,11 +1867,13 @@ Module SolveMod
         For Iter = 1 To MaxIter
             SolverIterations = Iter
 
-            'element flows at the current pressures, the tee and wye losses and the static assigned pressures from the last flows
+            'element flows at the current pressures (kept relaxed), the tee and wye losses and the static assigned pressures from the last flows
             Call UpdateTeeLosses()
             StaticChange = UpdateStaticPressures()
+            Dim Flow(NumElems) As Double
             For e = 1 To NumElems
-                ElemMdot(e) += FlowRelax * (ElementFlow(e, NodeP(ElemFrom(e)), NodeP(ElemTo(e)), ElemFf(e)) - ElemMdot(e))
+                Flow(e) = ElementFlow(e, NodeP(ElemFrom(e)), NodeP(ElemTo(e)), ElemFf(e))
+                ElemMdot(e) += FlowRelax * (Flow(e) - ElemMdot(e))
             Next e
             TBefore = CType(NodeT.Clone(), Double())
             Call BalanceEnergy()
@@ -1892,8 +1898,8 @@ Module SolveMod
             For e = 1 To NumElems
                 Dim a As Integer = ElemFrom(e)
                 Dim b As Integer = ElemTo(e)
-                If NodeEqn(a) > 0 Then Res(NodeEqn(a)) -= ElemMdot(e) : NodeThru(a) += Math.Abs(ElemMdot(e))
-                If NodeEqn(b) > 0 Then Res(NodeEqn(b)) += ElemMdot(e) : NodeThru(b) += Math.Abs(ElemMdot(e))
+                If NodeEqn(a) > 0 Then Res(NodeEqn(a)) -= Flow(e) : NodeThru(a) += Math.Abs(Flow(e))
+                If NodeEqn(b) > 0 Then Res(NodeEqn(b)) += Flow(e) : NodeThru(b) += Math.Abs(Flow(e))
 
                 Ff = ElemFf(e)
                 h = Math.Max(0.000001 * NodeP(a), 0.0000001)
@@ -1961,6 +1967,16 @@ Module SolveMod
                         If ToShutOff > 0.01 * ShutOff And StepB - StepA > ToShutOff Then Damp = Math.Min(Damp, 0.5 * ToShutOff / (StepB - StepA))
                     End If
                 Next e
+                'a choked pipe's free outlet end goes at most half way to its inlet's pressure (its flow has no slope there, and reverses past it)
+                For e = 1 To NumElems
+                    If ElemKind(e) = 1 AndAlso ElemChoked(e) Then
+                        Dim Up As Integer = If(Flow(e) >= 0, ElemFrom(e), ElemTo(e))
+                        Dim Dn As Integer = ElemFrom(e) + ElemTo(e) - Up
+                        Dim Gap As Double = NodeP(Up) - NodeP(Dn)
+                        Dim Rise As Double = If(NodeEqn(Dn) > 0, dP(NodeEqn(Dn)), 0) - If(NodeEqn(Up) > 0, dP(NodeEqn(Up)), 0)
+                        If NodeEqn(Dn) > 0 And Gap > 0 And Rise > 0.5 * Gap Then Damp = Math.Min(Damp, 0.5 * Gap / Rise)
+                    End If
+                Next e
                 'an imbalance that changed sign without getting smaller swings about a dead end
                 '(a square-root flow law there): the step is halved
                 If PrevRes IsNot Nothing Then
@@ -1969,7 +1985,6 @@ Module SolveMod
                     Next i
                 End If
                 PrevRes = Res
-                Damp = Damp * Relax
                 For n = 1 To NumNodes
                     If NodeEqn(n) > 0 Then
                         Dim Change As Double = Damp * dP(NodeEqn(n))
@@ -1978,7 +1993,7 @@ Module SolveMod
                             MaxRelDPNode = n
                         End If
                         MaxAbsDP = Math.Max(MaxAbsDP, Math.Abs(Change))
-                        NodeP(n) = Math.Min(Math.Max(NodeP(n) + Change, PLimLo), PLimHi)
+                        NodeP(n) = Math.Min(Math.Max(NodeP(n) + Relax * Change, PLimLo), PLimHi)
                     End If
                 Next n
             End If
@@ -2004,14 +2019,14 @@ Module SolveMod
                 For e = 1 To NumElems
                     ElemMdot(e) = ElementFlow(e, NodeP(ElemFrom(e)), NodeP(ElemTo(e)), ElemFf(e))
                 Next e
-                'a control or relief valve not in the state that these pressures call for goes on in that state
+                'a control, relief or check valve not in the state that these pressures call for goes on in that state
                 '(a control valve that has failed open or closed controls again first)
                 StateChanged = False
                 For e = 1 To NumElems
                     If ElemKind(e) = 4 AndAlso ElemState(e) <> JctObj(ElemObj(e)).JControlValve.SolverFailureState Then
                         JctObj(ElemObj(e)).JControlValve.SolverFailureState = If(JctObj(ElemObj(e)).JControlValve.SolverFailureState = 0, ElemState(e), 0)
                         StateChanged = True
-                    ElseIf ElemKind(e) = 5 AndAlso ElemState(e) <> ElemHeld(e) Then
+                    ElseIf ElemKind(e) <> 4 AndAlso ElemState(e) <> ElemHeld(e) Then
                         ElemHeld(e) = ElemState(e)
                         StateChanged = True
                     End If

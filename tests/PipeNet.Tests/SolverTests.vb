@@ -817,4 +817,107 @@ Public Class SolverTests
         Assert.True(CDbl(Cell("T Fluid Outlet")) < CDbl(Cell("T Fluid Inlet")))
     End Sub
 
+    ' A frictionless pipe with no fittings: J1 140 kPa (20.3053 psia) at 25 deg. C (536.67 R), P1
+    ' 15 m of 40 mm with the friction model "Frictionless" set in its window, the branch J2, P2 10 m
+    ' of 40 mm smooth, J3 125 kPa (18.1297 psia), Length March with Mach Number Limits. P1 loses no
+    ' stagnation pressure at any flow, so J2 = J1 (less the flow / 1000 psi of the steep line that
+    ' stands for it) and P2 alone sets the flow: Fanno flow (R 53.353
+    ' ft-lbf/lbm-R, k 1.4, mu 1.2345E-5 lbm/ft-s by Sutherland, f by Colebrook at each point's Re,
+    ' marched) from 20.3053 to 18.1297 psia, 0.299208 lbm/s. With fittings K 1.5 on P1 (f L/D + K =
+    ' F(M1) - F(M2) there), J2 by bisection: 19.7282 psia, 0.252071 lbm/s.
+    <Fact>
+    Public Sub FrictionlessPipeKeepsItsInletPressure()
+        BuildJunctionModel(JunctionTypeEnum.BRANCH, 1)
+        For Each Jct As Single() In {New Single() {1, 140}, New Single() {3, 125}}
+            With JctObj(JctIndexFromTag(CInt(Jct(0))))
+                .JPresKnown.Pressure = Jct(1)
+                .JPresKnown.PressureUnits = "kPa"
+                .JPresKnown.Temperature = 25
+                .JPresKnown.TemperatureUnits = "deg. C"
+                .IsJctDefined(False, False)
+            End With
+        Next
+        For p As Integer = 1 To 2
+            With PipeObj(p)
+                .ClearAllLengthSegments()
+                .LengthUnits = "meters"
+                .AddLengthSegment(If(p = 1, 15, 10))
+                .IDUnits = "mm"
+                .ID = 40
+                .IsPipeDefined(True)
+            End With
+        Next p
+        SetPipeInWindow(Sub(f)
+                            f.CMB_FrictionType.SelectedIndex = f.CMB_FrictionType.AFTListGetIndex(frictionModels.Frictionless)
+                            f.BTN_OK.PerformClick()
+                        End Sub)
+        RunBy(Function(f) f.OPT_SolutionMethod_LengthMachLimits)
+
+        Assert.InRange(JctResults(JctIndexFromTag(2)).PStagIn, 20.3053 - 0.001, 20.3053 + 0.001)
+        Assert.InRange(PipeResults(1).Mdot, 0.299208 * 0.999, 0.299208 * 1.001)
+        Assert.InRange(PipeResults(2).Mdot, 0.299208 * 0.999, 0.299208 * 1.001)
+
+        Dialogs.Answer(Of PipeForm)(Sub(f)
+                                        PipeFormsTests.ShowTabOf(f.BTN_Losses, f.TAB_Specs)
+                                        f.BTN_Losses.PerformClick()
+                                        f.BTN_OK.PerformClick()
+                                    End Sub)
+        Dialogs.Answer(Of AddLossPipeForm)(Sub(f)
+                                               f.TXT_AdditionalLoss.Text = "1.5"
+                                               f.BTN_OK.PerformClick()
+                                           End Sub)
+        Dialogs.Answer(Of GeneralOptionsForm)(Sub(f) f.BTN_OK.PerformClick())
+        FORMWorkspace.WorkspacePipeIndex = 1
+        OpenSpecWindow()
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(JctResults(JctIndexFromTag(2)).PStagIn, 19.7282 - 0.001, 19.7282 + 0.001)
+        Assert.InRange(PipeResults(1).Mdot, 0.252071 * 0.999, 0.252071 * 1.001)
+    End Sub
+
+    ' Fixed relaxation, flow 0.3 and pressure 0.4, with relative tolerances of 5E-5 set in the
+    ' Solution Control: J1 30 psia at 100 deg. F (559.67 R), P1 200 ft x 0.1 ft to the branch J2,
+    ' P2 150 ft x 0.08 ft to J3 18 psia, P3 100 ft x 0.06 ft to J4 16 psia, Length March with Mach
+    ' Number Limits. Hand: Fanno flow in each pipe (R 53.353, k 1.4, mu by Sutherland, f by
+    ' Colebrook, smooth, marched), J2 by bisection on the balance: 24.39845 psia, 0.108405 =
+    ' 0.065494 + 0.042911 lbm/s. Converged, the balance at J2 is within 5E-5 of its flow.
+    <Fact>
+    Public Sub FixedRelaxationConvergesWithinTheTolerance()
+        BuildJunctionModel(JunctionTypeEnum.BRANCH, 2)
+        For Each Jct As Single() In {New Single() {1, 30}, New Single() {3, 18}, New Single() {4, 16}}
+            With JctObj(JctIndexFromTag(CInt(Jct(0))))
+                .JPresKnown.Pressure = Jct(1)
+                .JPresKnown.Temperature = 100
+                .IsJctDefined(False, False)
+            End With
+        Next
+        For Each Pipe As Single() In {New Single() {1, 200, 0.1}, New Single() {2, 150, 0.08}, New Single() {3, 100, 0.06}}
+            With PipeObj(PipeIndexFromTag(CInt(Pipe(0))))
+                .ClearAllLengthSegments()
+                .AddLengthSegment(Pipe(1))
+                .ID = Pipe(2)
+                .IsPipeDefined(True)
+            End With
+        Next
+        SetSolutionControl(Sub(f)
+                               f.OPT_SolutionMethod_LengthMachLimits.Checked = True
+                               f.OPT_PressureToleranceType_Relative.Checked = True
+                               f.TXT_Pressure_Tolerance_Relative.Text = "5E-5"
+                               f.OPT_FlowToleranceType_Relative.Checked = True
+                               f.TXT_Flowrate_Tolerance_Relative.Text = "5E-5"
+                               f.OPT_Relax_Fixed.Checked = True
+                               f.TXT_FlowRelaxation.Text = "0.3"
+                               f.TXT_PressureRelaxation.Text = "0.4"
+                               f.BTN_OK.PerformClick()
+                           End Sub)
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(JctResults(JctIndexFromTag(2)).PStagIn, 24.39845 - 0.001, 24.39845 + 0.001)
+        Assert.InRange(PipeResults(1).Mdot, 0.108405 * 0.9998, 0.108405 * 1.0002)
+        Assert.InRange(PipeResults(1).Mdot - PipeResults(2).Mdot - PipeResults(3).Mdot, -0.00005 * 0.108405, 0.00005 * 0.108405)
+    End Sub
+
 End Class

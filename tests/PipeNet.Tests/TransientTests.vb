@@ -557,4 +557,61 @@ Public Class TransientTests
         Next
     End Sub
 
+    ' A check valve J2 (K 1, open throughout) between two pipes of 300 ft x 0.4 in (D 0.033333 ft,
+    ' A 8.7266E-4 ft2) carrying air at 68 deg. F (527.67 R), J1's pressure falling from 150 kPa at
+    ' 0 s to 110 kPa at 2 s (its window's table), J3 at 101.325 kPa; steps of 0.25 s to 2 s, every
+    ' 2nd written. Each step quasi-steady, Lumped Isothermal: each pipe by the isothermal law
+    '   P1^2 - P2^2 = (mdot/A)^2 R T / gc (f L/D + 2 ln(P1/P2))  (R 53.353 ft-lbf/lbm-R),
+    ' f by Colebrook at Re = mdot D / (A mu) (mu 1.2185E-5 lbm/ft-s), linear from 64/2300 at Re
+    ' 2300 to Colebrook's at 4000 (the System Properties' transition), and the valve's dP = K
+    ' (mdot/A)^2 / (2 rho1 gc) at its inlet's density, by bisection on the flow. At 150, 140, 130,
+    ' 120 and 110 kPa: 0.0028418, 0.0024306, 0.0019942, 0.0015139, 0.0010515 lbm/s (Re 8908 to
+    ' 3296; a branch in the valve's place 0.0028446 to 0.0010521).
+    <Fact>
+    Public Sub TimeSimulationThroughACheckValveSolvesEachStep()
+        Dim j As Integer = SolverTests.BuildJunctionModel(JunctionTypeEnum.CHECK_VALVE, 1)
+        For p As Integer = 1 To 2
+            With PipeObj(p)
+                .ClearAllLengthSegments()
+                .AddLengthSegment(300)
+                .IDUnits = "inches"
+                .ID = 0.4
+                .IsPipeDefined(True)
+            End With
+        Next p
+        SolverTests.SetInWindow(Of CheckValveForm)(j, Sub(f)
+                                                          f.OPT_Loss_KConstant.Checked = True
+                                                          f.TXT_Loss.Text = "1"
+                                                          f.BTN_OK.PerformClick()
+                                                      End Sub)
+        For Each Jct As String() In {New String() {"1", "150", "0", "150", "2", "110"}, New String() {"3", "101.325"}}
+            Dialogs.Answer(Of PressureJctForm)(Sub(f)
+                                                   Change_ComboBox_ListIndex(f.CMB_PressureUnits, "kPa", False, False, False)
+                                                   f.TXT_Pressure.Text = Jct(1)
+                                                   If Jct.Length > 2 Then FillTable(f.GRD_TransientData_FirstTransient, Jct.Skip(2).ToArray())
+                                                   f.BTN_OK.PerformClick()
+                                               End Sub)
+            FORMWorkspace.WorkspaceJctIndex = JctIndexFromTag(CInt(Jct(0)))
+            OpenSpecWindow()
+        Next
+        Dialogs.Answer(Of TransientControlForm)(Sub(f)
+                                                    f.TXT_StartTime.Text = "0"
+                                                    f.TXT_StopTime.Text = "2"
+                                                    f.TXT_TimeStep.Text = "0.25"
+                                                    f.TXT_Frequency.Text = "2"
+                                                    f.BTN_OK.PerformClick()
+                                                End Sub)
+        FORMMDI.MNU_AnalysisTime()
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.Empty(Dialogs.Messages)
+        Dim Flows() As Single = WrittenFlows(2)
+        Dim Hand() As Double = {0.0028418, 0.0024306, 0.0019942, 0.0015139, 0.0010515}
+        Assert.Equal(5, Flows.Length - 1)
+        For i As Integer = 0 To 4
+            Assert.InRange(Flows(i + 1), Hand(i) * 0.999, Hand(i) * 1.001)
+        Next
+    End Sub
+
 End Class
