@@ -79,8 +79,6 @@ Partial Module WORKMOD
 
         '***** UNDO/REDO CODE *****
         '=========================
-        ' ProcessClipStr takes the text up as it reads it; the whole text is kept for the undo.
-        undoStringTmp = clipstr
         ProcessClipStr(clipstr, Width, wrkspace, offset)
 
         '============================
@@ -273,11 +271,12 @@ Partial Module WORKMOD
             WkspGroups.DuplicateObject(objtypesEnum.objtypeJct, JctObj(i).Number, jctNumOffset(i))
         Next
 
-        ' The pasted clipboard text is kept with the workspace along with the EditPasteCopy flag
-        ' set below: its counts tell the undo which objects to take away.
-        FORMWorkspace.UndoString = undoStringTmp
         ' The selection arrays must be rebuilt before the NumberSelected counts are tested below.
         SetSelectedArrays()
+        ' The text of the pasted objects, where the paste put them, is kept with the workspace along
+        ' with the EditPasteCopy flag set below: its counts tell the undo which objects to take
+        ' away, and a redo brings them back from it.
+        BuildClipString(FORMWorkspace.UndoString, ErrorNum)
         FORMWorkspace.UndoFlag = editEnum.EditPasteCopy
         If FORMMenus.tb_View_ShowObjectStatus.Pressed Then
             ' Connections are refreshed only when the object status display is switched on.
@@ -583,8 +582,9 @@ Partial Module WORKMOD
                 Case editEnum.EditDeleted
                     WorkspaceUndoDelete(FORMWorkspace.DiagramWS)
                 Case editEnum.EditDuplicate
-                    ' A duplicate is undone by removing the new objects. Its redo below restores
-                    ' them through WorkspaceUndoDelete.
+                    ' A duplicate is undone by removing the new objects, not what is selected now.
+                    ' Its redo below restores them through WorkspaceUndoDelete.
+                    SelectUndoStringObjects()
                     WorkspaceUndoDup()
                     ' Assume the only major change since this flags was set
                     ' was assigning raw data to one junction.
@@ -605,7 +605,10 @@ Partial Module WORKMOD
                     ' positions recorded in the clipboard text.
                     WorkspacePasteCut(wrkspace, ProcessClipStrOffsetEnum.none, 0)
                 Case editEnum.EditPasteCopy
-                    WorkspacePasteCopy(wrkspace, ProcessClipStrOffsetEnum.none, 0)
+                    ' The pasted objects come back from their text where the paste put them, as a
+                    ' duplicate's do below; the clipboard's text would put them on the originals.
+                    WorkspaceUndoDelete(wrkspace)
+                    FORMWorkspace.UndoFlag = editEnum.EditPasteCopy
                 Case editEnum.EditDeleted
                     ' The undo brought the deleted objects back (WorkspaceUndoDelete): those, not
                     ' what is selected now, are deleted again.
@@ -639,7 +642,7 @@ Partial Module WORKMOD
 
     ''' <summary>
     ''' Selects the objects last in their lists, as many of each as the counts of the undo text give:
-    ''' those that a paste added or an undo of a delete or cut brought back.
+    ''' those that a paste or duplicate added or an undo of a delete or cut brought back.
     ''' </summary>
     Private Sub SelectUndoStringObjects()
         Dim UndoLines() As String = FORMWorkspace.UndoString.Split({vbCrLf}, StringSplitOptions.None)

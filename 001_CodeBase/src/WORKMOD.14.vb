@@ -284,6 +284,9 @@ Partial Module WORKMOD
         '  we can correctly reset  FORMWorkspace.UndoFlag to editDeleted
 
         SaveUndoFlag = FORMWorkspace.UndoFlag
+        ' The workspace's selection still holds the deleted junctions' images: it is cleared, as
+        ' WorkspaceDelete clears it, so that no later command draws them.
+        FORMWorkspace.DiagramWS.Selection.Clear()
         Call NoItemsSelected(False)
         'section added 08/23/05
         If WorkspacePref.ForceUpdateConnections = True Then

@@ -686,8 +686,9 @@ Public Class WorkspaceScenarioTests
         Mouse("Up", At)
     End Sub
 
-    ' P1 copied and pasted as P4; with P3 then clicked, Edit, Undo Paste takes P4 away, not P3. P2
-    ' cut and brought back by Edit, Undo; with P1 then clicked, Edit, Redo Cut cuts P2 again, not P1.
+    ' P1 copied and pasted as P4; with P3 then clicked, Edit, Undo Paste takes P4 away, not P3. P1
+    ' duplicated as P4; with P3 then clicked, Edit, Undo Duplicate takes P4 away, not P3. P2 cut and
+    ' brought back by Edit, Undo; with P1 then clicked, Edit, Redo Cut cuts P2 again, not P1.
     <Fact>
     Public Sub UndoPasteAndRedoCutActOnWhatThePasteAndCutConcerned()
         BuildFourJunctionModel(100)
@@ -703,6 +704,14 @@ Public Class WorkspaceScenarioTests
         ClickCommand(FORMMenus.tb_Edit_Undo)
         Assert.Equal({1, 2, 3}, Pipes())
 
+        Click(OnP1)
+        ClickCommand(FORMMenus.tb_Edit_Duplicate)
+        Assert.Equal({1, 2, 3, 4}, Pipes())
+        Click(OnP3)
+        Assert.Equal("&Undo Duplicate", FORMMenus.tb_Edit_Undo.Text)
+        ClickCommand(FORMMenus.tb_Edit_Undo)
+        Assert.Equal({1, 2, 3}, Pipes())
+
         Click(New Drawing.PointF(JctCentre(2).X, (JctCentre(2).Y + JctCentre(3).Y) / 2))
         ClickCommand(FORMMenus.tb_Edit_Cut)
         ClickCommand(FORMMenus.tb_Edit_Undo)
@@ -711,6 +720,29 @@ Public Class WorkspaceScenarioTests
         Assert.Equal("&Redo Cut", FORMMenus.tb_Edit_Undo.Text)
         ClickCommand(FORMMenus.tb_Edit_Undo)
         Assert.Equal({1, 3}, Pipes())
+    End Sub
+
+    ' The whole model copied and pasted (J5-J8, P4-P6), then Edit, Undo Paste, Redo Paste and Undo
+    ' Paste: the redo brings the copies back where the paste put them, P4 joining J5 and J6 again,
+    ' and the second undo takes them all away; Edit, Select All and Cut then cut the model.
+    <Fact>
+    Public Sub RedoPasteBringsTheCopiesBackWhereThePastePutThem()
+        BuildFourJunctionModel(100)
+        ClickCommand(FORMMenus.tb_Edit_SelectAll)
+        ClickCommand(FORMMenus.tb_Edit_Copy)
+        ClickCommand(FORMMenus.tb_Edit_Paste)
+        Dim Pasted As Drawing.PointF = JctCentre(5)
+        ClickCommand(FORMMenus.tb_Edit_Undo)
+        Assert.Equal("&Redo Paste", FORMMenus.tb_Edit_Undo.Text)
+        ClickCommand(FORMMenus.tb_Edit_Undo)
+        Assert.Equal(Pasted, JctCentre(5))
+        Assert.Equal({5, 6}, {PipeObj(PipeIndexFromTag(4)).UpstreamJctLabel, PipeObj(PipeIndexFromTag(4)).DownstreamJctLabel})
+        ClickCommand(FORMMenus.tb_Edit_Undo)
+        Assert.Equal({3, 4}, {MaxPipeIndex, MaxJctIndex})
+
+        ClickCommand(FORMMenus.tb_Edit_SelectAll)
+        ClickCommand(FORMMenus.tb_Edit_Cut)
+        Assert.Equal({0, 0}, {MaxPipeIndex, MaxJctIndex})
     End Sub
 
 End Class
