@@ -302,13 +302,12 @@ Partial Friend Class CJctValve
 
         'set the user to solver value based on the variable type
         Select Case LossType
-            ' Cv and Kv are copied unchanged. The linear loss coefficient is copied only for a
-            ' user-sourced valve. Any other loss type leaves the solver value as it was.
-            Case lossTypeEnum.lossTypeCv
+            ' The loss types as the solver reads them (JunctionLossK): Cv (0) and Kv (7) are copied
+            ' unchanged, a K factor (1) only for a user-sourced valve. Any other loss type leaves
+            ' the solver value as it was.
+            Case 0, 7
                 mvarSolverLossValue = NewValue
-            Case lossTypeEnum.lossTypeKv
-                mvarSolverLossValue = NewValue
-            Case lossTypeEnum.lossTypeLinLossCoeff
+            Case 1
                 If ValveSource = valveSourceEnum.valveSourceUser Then
                     mvarSolverLossValue = NewValue
                 End If

@@ -358,6 +358,9 @@ Partial Friend Class CScenarioManager
             If MakeReadOnly Then .ReadOnlyScenarioFlag = 1
             If PFAScenario = True Then .ScenarioTypeFlag = 1
             '
+            ' Its settings (system properties, solution control, output control, ...) are the
+            ' model's, as the lines below write them out in full.
+            Call .UpdateScenario(False)
             Call .UpdateCurrentScenarioSysProps(True)
             Call .UpdateCurrentScenarioSettings(True)
             Call .UpdateCurrentScenarioOutputData(True)
@@ -648,8 +651,8 @@ Partial Friend Class CScenarioManager
         Else
             SetCostReportParamAvailibility(FORMMDI.costcalcMode, CostSettings.CostDataType, CostSettings.CostType(1))
         End If
-        'set cost report units
-        SetUserCostReportUnits()
+        'set cost report units (those of the cost data type: money, or the engineering cost's units)
+        SetOutputCostUnits(-1, 0)
 
         ' The generation is the separator count. With separator "|", the path "Base|A|B" gives 2.
         mvarGeneration = CommonStrings.CountCharacterOccurence(mvarCurrentPathName, ScenarioPathSeparator) 'get generation of current scenario

@@ -972,7 +972,9 @@ Partial Module Optimization
 	''' <summary>
 	''' LinkData convention: -1 marks a group's basis pipe, a positive value is the Number of the
 	''' basis pipe it follows, and 0 means unlinked. SizeGroupPipeLinkTag holds the basis pipe's
-	''' Number, or 0 for none. Nothing changes unless automated sizing is used.
+	''' Number, or 0 for none. Nothing changes unless automated sizing is used. The links of the whole
+	''' model are set from the groups only with Custom Common Size Groups chosen; otherwise the links
+	''' given in the pipe windows stand.
 	''' </summary>
 	Public Sub ResetLinksFromCustomSizeGroups(Optional ByVal SinglePipeOnly As Boolean = False, Optional ByVal SinglePipeIndex As Integer = -1, Optional ByVal OldGroupIndex As Integer = -1, Optional ByVal NewGroupIndex As Integer = -1)
 
@@ -1078,7 +1080,7 @@ Partial Module Optimization
 				Else
 					PipeObj(SinglePipeIndex).LinkData = 0
 				End If
-			Else
+			ElseIf OptimizationData.CommonSizeGroupType = comsizegroupEnum.comsizegroupCustomGroups Then
 				' Initialize the link data to 0 as a marker for later
 				' see issue 1219
 

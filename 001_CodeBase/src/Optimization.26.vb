@@ -213,9 +213,9 @@ Partial Module Optimization
 
     ''' <summary>
     ''' The cost of one type from a junction's cost items. An item counts once for each pump of a
-    ''' pump junction. Power is the hydraulic power the solution gives a pump (its flow times its
-    ''' stagnation pressure rise, Btu/s), energy that power over the system life (kW-hr); the size of
-    ''' a junction is the largest inner diameter of its pipes.
+    ''' pump junction. Power is a compressor's overall power, as its summary gives it (Btu/s),
+    ''' energy that power over the system life (kW-hr); the size of a junction is the largest inner
+    ''' diameter of its pipes.
     ''' </summary>
     Private Function JctItemCosts(ByVal JctIndex As Integer, ByVal CostType As optobjCostTypeEnum, ByVal CostTypeIndex As Integer, ByVal LifeHours As Single, ByVal RecordCostDBDesc As Boolean) As Double
         Dim k, i As Integer
@@ -223,6 +223,7 @@ Partial Module Optimization
         Dim Units As Integer = 1
         Dim Size As Single = 0
         Dim Power As Single = 0
+        Dim Values() As Double = Nothing
         Dim Amount, SizeValue As Single
         Dim Cost As Double = 0
 
@@ -232,11 +233,8 @@ Partial Module Optimization
             Next i
             If .JctType = JunctionTypeEnum.PUMP Then
                 If .JPump.NumPumps <> 0 Then Units = Math.Abs(.JPump.NumPumps)
-                If JctIndex <= JctResults.GetUpperBound(0) Then
-                    With JctResults(JctIndex)
-                        If .RhoIn > 0 Then Power = CSng(Math.Max((.MdotThru / .RhoIn) * (.PStagOut - .PStagIn) * 144 / 778.169, 0))
-                    End With
-                End If
+                GetPumpSumOutputVars(1, {0, JctIndex}, Values, pumpsumOutputEnum.pumpsumOverallPower, "", 0, True, False)
+                Power = CSng(Math.Max(Values(1), 0))
             End If
 
             For k = 1 To .NumCostItems

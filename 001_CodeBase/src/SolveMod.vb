@@ -408,7 +408,13 @@ Module SolveMod
 
         Call EvaluateDesign(ShowProgress, False)
         If OptimizationUse = OptimizationUseEnum.OptimizationUseGSC Then GSCManager.UpdateFinalValues()
-        If OptimizationUse = OptimizationUseEnum.OptimizationUseOptimize Then Call TransferContinuousDataToPipes()
+        If OptimizationUse = OptimizationUseEnum.OptimizationUseOptimize Then
+            Call TransferContinuousDataToPipes()
+            ' The sized pipes' size and type names (SolverSize) from their sized diameters.
+            For p As Integer = 1 To MaxPipeIndex
+                If PipeObj(p).IsPipeDiscreteOrDependent Then PipeObj(p).UpdateOptimizedParams()
+            Next p
+        End If
         If CancelRequested Then SolverError = SolverErrorEnum.CANCEL_SOLVER
     End Sub
 

@@ -223,9 +223,10 @@ Public Class JobTests
     ''' Air at 68 deg. F from 14.73 psia (J1) through pipe 1 (4200 ft), a branch (J2) and pipe 2
     ''' (2400 ft) to 14.7 psia (J3), both steel 4 inch Schedule 40 at the start and sized among the
     ''' steel 1, 2 and 4 inch Schedule 40 sizes, discrete, for the sizing panel's objective Objective
-    ''' with the design requirement Kind of Limit (Units) on pipe 1. Returns the report's lines.
+    ''' with the design requirement Kind of Limit (Units) on pipe 1; BeforeRun, when given, acts
+    ''' just before Analysis > Run. Returns the report's lines.
     ''' </summary>
-    Private Shared Function SizeSteelLine(ByVal Objective As Func(Of SizingObjectiveUC, RadioButton), ByVal Kind As CConstraintManager.pipeconstEnums, ByVal Limit As Single, ByVal Units As String) As List(Of String)
+    Private Shared Function SizeSteelLine(ByVal Objective As Func(Of SizingObjectiveUC, RadioButton), ByVal Kind As CConstraintManager.pipeconstEnums, ByVal Limit As Single, ByVal Units As String, Optional ByVal BeforeRun As Action = Nothing) As List(Of String)
         Dim Api As New AFTAPI.AFTAPIService
         Dim Steel As CPipeMaterial = PipeMaterialList(1)
         For k As Integer = 1 To 3
@@ -276,6 +277,7 @@ Public Class JobTests
             FORMSizingPanel.BTN_ButtonPanelRight.PerformClick()
         Next
         CType(PageShown(), SizingMethodUC).OPT_Optimize_Discrete.Checked = True
+        If BeforeRun IsNot Nothing Then BeforeRun()
         FORMMDI.MNU_AnalysisRun()
         Assert.Empty(Dialogs.Messages)
         Return FORMOutput.LST_GeneralOutput.Items.Cast(Of Object).Select(Function(o) o.ToString()).ToList()
@@ -886,6 +888,170 @@ Public Class JobTests
         FORMMDI.MNU_OptionsGeneral()
         Assert.NotEqual(Before, CBool(GeneralPref.ShowTipAtStartup))
         Assert.Contains("TipAtStartUp= " & GeneralPref.ShowTipAtStartup, IO.File.ReadAllText(INI_FileName))
+    End Sub
+
+    ''' <summary>
+    ''' Assigned pressures J1 (P1 psia) and J3 (P3 psia), both at TdegF, joined through junction J2
+    ''' of type Mid by pipes 1 and 2 (LengthFt long, IDFt across); the working fluid is air.
+    ''' </summary>
+    Private Shared Function BuildLine(ByVal Mid As JunctionTypeEnum, ByVal P1 As Single, ByVal TdegF As Single, ByVal P3 As Single, ByVal LengthFt As Single, ByVal IDFt As Single) As Integer
+        Dim Api As New AFTAPI.AFTAPIService
+        For k As Integer = 1 To 3
+            Assert.Equal("", Api.AFTAPIAddJctByCoords(If(k = 2, Mid, JunctionTypeEnum.PRESSURE_KNOWN), k, 100 + 200 * (k - 1), 100))
+            If k > 1 Then Assert.Equal("", Api.AFTAPIAddPipe(k - 1, k - 1, k))
+        Next
+        AutoConnectAll(False)
+        For Each Tag As Integer In {1, 3}
+            With JctObj(JctIndexFromTag(Tag))
+                .JPresKnown.Pressure = If(Tag = 1, P1, P3) : .JPresKnown.PressureUnits = "psia" : .JPresKnown.Temperature = TdegF : .JPresKnown.TemperatureUnits = "deg. F"
+                .IsJctDefined(False, False)
+            End With
+        Next
+        For p As Integer = 1 To 2
+            With PipeObj(PipeIndexFromTag(p))
+                .LengthUnits = "feet" : .AddLengthSegment(LengthFt) : .IDUnits = "feet" : .ID = IDFt : .IsPipeDefined(True)
+            End With
+        Next
+        ReDim SystemData.ProjectFluid(1)
+        SystemData.ProjectFluid(1) = New CFluid
+        SystemData.ProjectFluid(1).FluidName = "air"
+        SystemData.NumberOfProjectFluids = 1
+        Return JctIndexFromTag(2)
+    End Function
+
+    ' Air at 60 deg. F from 14.7 psia through pipe 1 (40 ft, 0.25 ft across), a compressor of a
+    ' fixed 2 psid rise, 75 % efficient, and pipe 2 (the same) into 16.5 psia; its energy costs
+    ' 0.12 dollars a kW-hr over a life of 2 years. Hand (Fanno pipes, smooth, Colebrook; k 1.4, cp
+    ' 0.23996 Btu/lbm-R): 0.24760 lbm/s from 14.5967 to 16.5967 psia, the power mdot cp T01
+    ' (r^(0.4/1.4) - 1) / 0.75 = 1.5384 Btu/s (2.1766 hp), 1.6231 kW x 17,520 hr x 0.12 = 3,412
+    ' dollars (at the program's 1.05435 kW a Btu/s, 3,410). Inlet volume flow x rise with no
+    ' efficiency gave 2,677.
+    <Fact>
+    Public Sub CompressorEnergyCostTakesItsPower()
+        Dim J As Integer = BuildLine(JunctionTypeEnum.PUMP, 14.7, 60, 16.5, 40, 0.25)
+        ' What the compressor window's OK leaves for a fixed rise, with Include Cost in Report.
+        With JctObj(J).JPump
+            .PumpType = 4 : .DesignFlowHead = 2 : .DesignFlowHeadUnits = "psid"
+            .ThermalEffType = 2 : .NominalEfficiencyUnits = "Percent" : .NominalEfficiency = 75
+            .OptimizeFlag = optlevelEnum.optlevelCostReportOnly
+        End With
+        Assert.True(JctObj(J).IsJctDefined(False, False))
+        SetModelStatus(False, True, False)
+        FORMMDI.MNU_Analysis_CostCalc(optlevelEnum.optlevelCostReportOnly)
+        Dialogs.Answer(Of OptimizationControlForm)(Sub(frm)
+                                                       frm.OPT_Optimize_CalculateCosts.Checked = True
+                                                       frm.LST_Objectives.SetItemChecked(frm.LST_Objectives.FindStringExact("Operation/Energy"), True)
+                                                       frm.TXT_Life.Text = "2"
+                                                       frm.CMB_SystemLifeUnits.Text = "years"
+                                                       frm.OPT_EnergyCostSource_ThisInformation.Checked = True
+                                                       frm.TXT_EnergyCost.Text = "0.12"
+                                                       frm.CMB_EnergyCostPerUnits.Text = "kW-hr"
+                                                       frm.BTN_OK.PerformClick()
+                                                   End Sub)
+        FORMMDI.MNU_AnalysisOptimization()
+        FORMMDI.MNU_AnalysisRun()
+        Assert.Empty(Dialogs.Messages)
+        Dim Total As String = FORMOutput.LST_GeneralOutput.Items.Cast(Of Object).Last().ToString()
+        Assert.EndsWith("U.S. Dollars", Total)
+        Assert.InRange(CDbl(Total.Split("="c)(1).Replace("U.S. Dollars", "")), 3400, 3420)
+    End Sub
+
+    ' The sizing of SizingForAMinimumVelocityReadsThePipesVelocity for at least 3.0E-4 lbm/s in
+    ' pipe 1, whose window makes it the link basis and pipe 2's window links to it. By the same
+    ' laminar law: 1 and 1 inch carry 1.861E-4 lbm/s, 2 and 2 inch 2.806E-3, the least volume of an
+    ' equal pair, 0.023304 x 6600 = 153.80 ft3 (unlinked 2 and 1 inch, 4.586E-4 at 112.28 ft3).
+    <Fact>
+    Public Sub LinkedPipesAreSizedTogether()
+        Dim Lines As List(Of String) = SizeSteelLine(Function(o) o.OPT_Obj_FlowVolume, CConstraintManager.pipeconstEnums.CNPIPE_MIN_MFLOW, 0.0003, "lbm/sec",
+            Sub()
+                For Each Tag As Integer In {1, 2}
+                    Dim Basis As Boolean = (Tag = 1)
+                    Dialogs.Answer(Of PipeForm)(Sub(f)
+                                                    If Basis Then f.OPT_Linking_LinkBasis.Checked = True Else f.OPT_Linking_LinkToPipe.Checked = True
+                                                    f.BTN_OK.PerformClick()
+                                                End Sub)
+                    FORMWorkspace.WorkspacePipeIndex = PipeIndexFromTag(Tag)
+                    OpenSpecWindow()
+                Next
+            End Sub)
+        Assert.Equal(1, PipeObj(PipeIndexFromTag(2)).LinkData)
+        Assert.Equal(2.067 / 12, PipeObj(1).IDFeet(diaChangeEnum.diaSolver), 3)
+        Assert.Equal(2.067 / 12, PipeObj(2).IDFeet(diaChangeEnum.diaSolver), 3)
+        Assert.Contains("Total Cost Of Items In Sizing = 153.8  feet3", Lines)
+    End Sub
+
+    ' The sizing above unlinked, in the internal database's air picked in System Properties, sizes
+    ' pipe 1 to 2 inch and pipe 2 to 1 inch; Generate Disconnected Scenario after it gives a
+    ' scenario that loads with those sizes and runs: 4.586E-4 lbm/s by hand.
+    <Fact>
+    Public Sub OptimizedScenarioHoldsTheSizesAndRuns()
+        SizeSteelLine(Function(o) o.OPT_Obj_FlowVolume, CConstraintManager.pipeconstEnums.CNPIPE_MIN_MFLOW, 0.0003, "lbm/sec",
+            Sub()
+                Dialogs.Answer(Of SystemPropertiesForm_Arrow)(Sub(frm)
+                                                                   frm.OPT_Database_RENVEVIAStandard.Checked = True
+                                                                   frm.LVW_AvailableFluids.Items.Cast(Of ListViewItem).First(Function(i) i.Text = "Air").Selected = True
+                                                                   frm.BTN_Add.PerformClick()
+                                                                   frm.BTN_OK.PerformClick()
+                                                               End Sub)
+                Dialogs.AnswerMessage(DialogResult.Yes)
+                FORMMDI.MNU_AnalysisFluid()
+                Dialogs.Messages.Clear()
+            End Sub)
+        Dialogs.Answer(Of NameForm)(Sub(f)
+                                        f.TXT_Name.Text = "S1Sized"
+                                        f.BTN_OK.PerformClick()
+                                    End Sub)
+        FORMMDI.MNU_ViewOptScenario()
+        FORMMDI.MNU_ViewScenarioManager()
+        Dim Tree As TreeView = FORMMDI.ScenarioMgrControl1.TVW_Scenarios
+        Tree.SelectedNode = Tree.Nodes(0).Nodes(0)
+        FORMMDI.ScenarioMgrControl1.LoadSelectedScenario(Tree, True)
+        Assert.StartsWith("S1Sized", Tree.SelectedNode.Text)
+        Assert.Equal({"2 inch", "1 inch"}, {PipeObj(PipeIndexFromTag(1)).Size, PipeObj(PipeIndexFromTag(2)).Size})
+        Assert.Equal(1.049!, PipeObj(PipeIndexFromTag(2)).ID)
+        Assert.True(FORMMDI.ModelReady)
+        SolverConverged = False
+        FORMMDI.MNU_AnalysisRun()
+        Assert.Empty(Dialogs.Messages)
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(PipeResults(1).Mdot, 0.0004586 * 0.99, 0.0004586 * 1.01)
+    End Sub
+
+    ' Air at 70 deg. F from 15.2 psia through pipe 1 (10 ft, 0.1 ft across), a valve of K 1 set in
+    ' its window and pipe 2 (the same) into 14.7 psia carries 0.0664 lbm/s; goal seek on the
+    ' valve's Loss Value for 0.06 lbm/s. Hand (Fanno pipes, smooth, Colebrook; the valve's loss K
+    ' G^2 / (2 rho0 gc) at its inlet stagnation density): pipe 1 from 15.2 to 15.0359 psia, pipe 2
+    ' from 14.8679 to 14.7, K 2.0446 (2.0366 on the static density).
+    <Fact>
+    Public Sub GoalSeekSetsTheLossValueOfAValve()
+        Dim J As Integer = BuildLine(JunctionTypeEnum.VALVE, 15.2, 70, 14.7, 10, 0.1)
+        Dialogs.Answer(Of ValveForm)(Sub(f)
+                                         f.OPT_Loss_KConstant.Checked = True
+                                         f.TXT_Loss.Text = "1"
+                                         f.BTN_OK.PerformClick()
+                                     End Sub)
+        FORMWorkspace.WorkspaceJctIndex = J
+        OpenSpecWindow()
+        SetModelStatus(False, True, False)
+        FORMMDI.gscAccess = gscAccessEnum.gscAccessUse
+        Dialogs.Answer(Of GSCForm)(
+            Sub(f)
+                f.BTN_NewVariable.PerformClick()
+                f.GRD_Variables.TextMatrix(1, 3) = JunctionTypeText(JunctionTypeEnum.VALVE)
+                f.GRD_Variables.TextMatrix(1, 4) = JctObj(J).NumberAndName(True, 1, False)
+                f.GRD_Variables.TextMatrix(1, 5) = "Loss Value"
+                f.TAB_Specs.SelectedTab = f.TAB_Goals
+                f.BTN_NewGoal.PerformClick()
+                f.GRD_Goals.TextMatrix(1, 6) = "0.06"
+                f.GRD_Goals.TextMatrix(1, 7) = "lbm/sec"
+                f.BTN_OK.PerformClick()
+            End Sub)
+        FORMMDI.MNU_AnalysisGSC()
+        FORMMDI.MNU_AnalysisRun()
+        Assert.Empty(Dialogs.Messages)
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(PipeResults(2).Mdot, 0.0599, 0.0601)
+        Assert.InRange(JctObj(J).JValve.LossValue(diaChangeEnum.diaSolver), 2.0446 * 0.998, 2.0446 * 1.002)
     End Sub
 
 End Class
