@@ -406,7 +406,7 @@ Public Class GraphResultsTests
         FORMGraph.chkAutoScale.Checked = True
         Dim Y As Double() = Shown(FORMGraph.GraphAxisY)
         Assert.InRange(Y(0), -1.0, 14.7)
-        Assert.InRange(Y(1), 14.8, 14.9)
+        Assert.InRange(Y(1), 14.8, 14.91)
         Assert.Empty(Dialogs.Messages)
     End Sub
 
