@@ -499,6 +499,11 @@ Partial Friend Class CJctHeatExch
                 ThisJctObj.SecondConvCoefficient = Me.SecondConvCoefficient
                 ThisJctObj.SecondConvCoefficientUnits = Me.SecondConvCoefficientUnits
                 ThisJctObj.DesignFactorHeatTransfer = Me.DesignFactorHeatTransfer
+                ' A linked exchanger set up before this one takes the link, area and coefficient
+                ' in solver units too.
+                ThisJctObj.LinkThermalToHexIndex = ParentJctIndex
+                ThisJctObj.SecondAreaSolver = SecondAreaSolver
+                ThisJctObj.SecondConvCoefficientSolver = SecondConvCoefficientSolver
                 ThisJctObj = Nothing
             End If
         End If

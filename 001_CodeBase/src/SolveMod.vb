@@ -2066,7 +2066,8 @@ Module SolveMod
     ''' (ElemOutletT), a stream through a pump or compressor raised by its compression
     ''' (CompressorTempRise), within the Solution Control's temperature limits; the node
     ''' downstream of a heat exchanger (its own node, or the outlet of its loss element) takes its
-    ''' heat (HeatExchangerOutletT), and HeatTIn keeps the temperature flowing into that heat.
+    ''' heat (HeatExchangerOutletT), and HeatTIn keeps the temperature flowing into that heat; the
+    ''' gas of a heat exchanger with a thermal link is the second stream of the one linked to it.
     ''' Repeated until the temperatures settle (a node's inflow may come from another free node).
     ''' </summary>
     Private Sub BalanceEnergy()
@@ -2110,6 +2111,14 @@ Module SolveMod
                     NewT = SumMT(n) / SumM(n)
                     If HeatJct(n) > 0 Then
                         HeatTIn(HeatJct(n)) = NewT
+                        'a thermal link: this gas is the second stream of the heat exchanger linked to it
+                        If JctObj(HeatJct(n)).JHeatExch.LinkThermalToHexNumber > 0 And JctObj(HeatJct(n)).JHeatExch.LinkThermalToHexIndex > 0 Then
+                            With JctObj(JctObj(HeatJct(n)).JHeatExch.LinkThermalToHexIndex).JHeatExch
+                                .SecondFlowRateSolver = SumM(n)
+                                .SecondSpecificHeatSolver = GasCp()
+                                .SecondInletTempSolver = NewT
+                            End With
+                        End If
                         NewT = HeatExchangerOutletT(HeatJct(n), NewT, SumM(n), n)
                     End If
                     NewT = Math.Min(Math.Max(NewT, TLimLo), TLimHi)
@@ -2146,7 +2155,8 @@ Module SolveMod
     ''' static one raised by the dynamic temperature V^2 / (2 cp gc J) of the flow leaving n into
     ''' its pipe), or for the types that exchange heat with a second stream TIn raised by
     ''' eff Cmin (T2 - TIn) / (mdot cp), eff its effectiveness (HexEffectiveness) for
-    ''' NTU = U A / Cmin, C = mdot cp of each stream and T2 the second stream's inlet temperature.
+    ''' NTU = U A / Cmin, C = mdot cp of each stream and T2 the second stream's inlet temperature
+    ''' (of two linked ones, a cross-flow type's mixed stream is the primary link's, the lower index).
     ''' With no heat transfer (special condition 2) the gas leaves at TIn.
     ''' </summary>
     Private Function HeatExchangerOutletT(ByVal j As Integer, ByVal TIn As Double, ByVal Mdot As Double, ByVal n As Integer) As Double
@@ -2159,7 +2169,7 @@ Module SolveMod
                     CSys = Mdot * GasCp()
                     CSec = .SecondFlowRateSolver * .SecondSpecificHeatSolver
                     CMin = Math.Min(CSys, CSec)
-                    If CMin > 0 Then Return TIn + HexEffectiveness(.HexType, .SecondConvCoefficientSolver * .SecondAreaSolver / 3600 / CMin, CMin / Math.Max(CSys, CSec), CSys <= CSec) * CMin * (.SecondInletTempSolver - TIn) / CSys
+                    If CMin > 0 Then Return TIn + HexEffectiveness(.HexType, .SecondConvCoefficientSolver * .SecondAreaSolver / 3600 / CMin, CMin / Math.Max(CSys, CSec), (CSys <= CSec) <> (.LinkThermalToHexNumber > 0 And j > .LinkThermalToHexIndex)) * CMin * (.SecondInletTempSolver - TIn) / CSys
                 Case HexEnum.HexControlledDischargeTempStatic
                     If .DischargeTemperatureSolver <= 0 Then Return TIn
                     For k As Integer = 1 To JctObj(j).NumberOfPipes

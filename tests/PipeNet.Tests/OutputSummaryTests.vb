@@ -666,4 +666,66 @@ Public Class OutputSummaryTests
         Assert.Equal({"Valve Summary"}, FORMOutput.TAB_JunctionOutput.TabPages.Cast(Of C1.Win.C1Command.C1DockingTabPage)().Select(Function(p) p.Text).Where(Function(p) p.EndsWith("Summary")))
     End Sub
 
+    ' Air in at J1, 0.1 lbm/s at 300 deg. F, through the heat exchanger J2 into J3 (20 psia, 68 deg.
+    ' F), and 0.15 lbm/s from J3 through the heat exchanger J4 out at J5. J2's window has its own
+    ' second stream (counter-flow, 2 ft2 at U 30, 0.2 lbm/s of cp 0.9 in at 350 deg. F); J4's window,
+    ' counter-flow with 2 ft2 at U 60, links it to J2: each gas is the other's second stream, both
+    ' by J4's model. Hand (e-NTU, counter-flow, cp 0.23997): C 0.023997 and 0.035996 Btu/s-R,
+    ' NTU = (60 x 2 / 3600) / 0.023997 = 1.38906, Cr 2/3, effectiveness 0.638545, Q = 0.638545 x
+    ' 0.023997 x (300 - 68) = 3.55498 Btu/s; the hot gas leaves at 300 - Q / 0.023997 = 151.857
+    ' deg. F, the cold at 68 + Q / 0.035996 = 166.762 deg. F.
+    <Fact>
+    Public Sub ThermallyLinkedExchangersExchangeHeatByTheirModel()
+        BuildLine({JunctionTypeEnum.FLOW_KNOWN, JunctionTypeEnum.HEAT_EXCH, JunctionTypeEnum.PRESSURE_KNOWN, JunctionTypeEnum.HEAT_EXCH, JunctionTypeEnum.FLOW_KNOWN}, {20, 20, 20, 20})
+        JctObj(JctIndexFromTag(3)).JPresKnown.Pressure = 20
+        For Each Flow As String() In {New String() {"1", "0.1", "300"}, New String() {"5", "0.15", ""}}
+            SetInWindow(Of FlowJctForm)(CInt(Flow(0)), Sub(f)
+                                                           f.OPT_Location_Inflow.Checked = (Flow(0) = "1")
+                                                           f.OPT_Location_Outflow.Checked = (Flow(0) = "5")
+                                                           f.TXT_Flow.Text = Flow(1)
+                                                           Change_ComboBox_ListIndex(f.CMB_FlowUnits, "lbm/sec", False, False, False)
+                                                           f.TXT_Temperature.Text = Flow(2)
+                                                           Change_ComboBox_ListIndex(f.CMB_TemperatureUnits, "deg. F", False, False, False)
+                                                           Change_ComboBox_ListIndex(f.CMB_Fluid, "air", False, False, False)
+                                                           f.BTN_OK.PerformClick()
+                                                       End Sub)
+        Next
+        For Each Tag As Integer In {2, 4}
+            SetInWindow(Of HexForm)(Tag, Sub(f)
+                                             f.OPT_Loss_KConstant.Checked = True
+                                             f.TXT_Loss.Text = "1"
+                                             f.CMB_HeatExchangerType.SelectedIndex = f.CMB_HeatExchangerType.AFTListGetIndex(HexEnum.HexCounterFlow)
+                                             f.TXT_Thermal_HeatTransferArea.Text = "2"
+                                             f.CMB_ThermalUnits_HeatTransferArea.Text = "feet2"
+                                             f.TXT_Thermal_OverallHeatTransfer.Text = If(Tag = 2, "30", "60")
+                                             f.CMB_ThermalUnits_OverallHeatTransfer.Text = "Btu/hr-ft2-R"
+                                             If Tag = 2 Then
+                                                 f.TXT_Thermal_FlowRate.Text = "0.2"
+                                                 f.CMB_ThermalUnits_FlowRate.Text = "lbm/sec"
+                                                 f.TXT_Thermal_SpecificHeat.Text = "0.9"
+                                                 f.CMB_ThermalUnits_SpecificHeat.Text = "Btu/lbm-R"
+                                                 f.TXT_Thermal_InletTemperature.Text = "350"
+                                                 f.CMB_ThermalUnits_InletTemperature.Text = "deg. F"
+                                             Else
+                                                 f.CHK_HeatTransferSecondary.Checked = True
+                                                 f.CMB_HeatTransferSecondary.SelectedIndex = f.CMB_HeatTransferSecondary.AFTListGetIndex(2)
+                                             End If
+                                             f.BTN_OK.PerformClick()
+                                         End Sub)
+        Next
+        ModelDefined()
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.Empty(Dialogs.Messages)
+        Dim Grid As RENVEVIAGrid = FORMOutput.GRDLST_Summary(OutputForm.summarygridEnum.summarygridHex)
+        Dim Expected = {New Double() {2, -3.55498, 68, 166.762}, New Double() {4, 3.55498, 300, 151.857}}
+        For Each Row As Double() In Expected
+            Assert.InRange(Cell(Grid, CInt(Row(0)), "Heat Rate In"), Row(1) - 0.001, Row(1) + 0.001)
+            Assert.InRange(Cell(Grid, CInt(Row(0)), "T Stag 2nd Inlet"), Row(2) - 0.005, Row(2) + 0.005)
+            Assert.InRange(Cell(Grid, CInt(Row(0)), "T Stag 2nd Outlet"), Row(3) - 0.005, Row(3) + 0.005)
+        Next
+    End Sub
+
 End Class
