@@ -526,8 +526,9 @@ Partial Module SolveMod
     ''' Flow Mdot (lbm/sec) of the loss element e of a junction with a "CdA (for sonic choking)"
     ''' (ElemCdA), at most its sonic flow from the upstream stagnation state P0, T0,
     '''   mdot* = CdA P0 sqrt(k gc / (Z R T0)) (2 / (k + 1))^((k + 1) / (2 (k - 1))).
-    ''' ElemChoked(e) is set when it passes that. A spray discharges through the CdA of its K (A /
-    ''' K^0.5) by the compressible nozzle law to the pressure P beyond it, r = P / P0,
+    ''' ElemChoked(e) is set when it passes that. A spray and an exit orifice given by its Cd
+    ''' discharge through the CdA of their K (A / K^0.5) by the compressible nozzle law to the
+    ''' pressure P beyond them, r = P / P0,
     '''   mdot = CdA (2 k / (k - 1) rho0 P0 gc (r^(2/k) - r^((k + 1)/k)))^0.5,
     ''' below the critical ratio (2 / (k + 1))^(k / (k - 1)) at that ratio (its sonic flow).
     ''' </summary>
@@ -539,7 +540,7 @@ Partial Module SolveMod
         T0 = NodeT(If(Mdot > 0, ElemFrom(e), ElemTo(e)))
         K = FluidGamma
         MMax = ElemCdA(e) * P0 * 144 * Math.Sqrt(K * GC * FluidDensity(P0, T0) / (P0 * 144)) * (2 / (K + 1)) ^ ((K + 1) / (2 * (K - 1)))
-        If JctObj(ElemObj(e)).JctType = JunctionTypeEnum.SPRAY And Not ElemLaw(e) Then
+        If (JctObj(ElemObj(e)).JctType = JunctionTypeEnum.SPRAY OrElse JctNodeExit(ElemObj(e)) > 0 AndAlso JctObj(ElemObj(e)).JctType = JunctionTypeEnum.ORIFICE AndAlso JctObj(ElemObj(e)).JOrifice.LossType = 0) And Not ElemLaw(e) Then
             R = Math.Min(Pa, Pb) / P0
             ElemChoked(e) = R < (2 / (K + 1)) ^ (K / (K - 1))
             If ElemChoked(e) Then R = (2 / (K + 1)) ^ (K / (K - 1))
@@ -554,13 +555,14 @@ Partial Module SolveMod
     ''' A junction's "CdA (for sonic choking)" (ft2, 0 when none): the CdA its solver data hold
     ''' (CdASolver: valves, check and relief valves, area changes, sprays), else the restricted
     ''' area of its window (bends, general components, orifices, screens and venturis), and a
-    ''' spray's CdA (RestrictionArea) when it gives the spray's loss.
+    ''' spray's CdA (RestrictionArea) when it gives the spray's loss, as an exit orifice's Cd does.
     ''' </summary>
     Private Function JctChokeArea(ByVal j As Integer) As Double
         With JctObj(j)
             If .CdASolver > 0 Then Return .CdASolver
             Select Case .JctType
                 Case JunctionTypeEnum.ELBOW, JunctionTypeEnum.GENCOMP, JunctionTypeEnum.ORIFICE, JunctionTypeEnum.SCREEN_LOSS, JunctionTypeEnum.VENTURI
+                    If .JctType = JunctionTypeEnum.ORIFICE AndAlso .JOrifice.LossType = 0 AndAlso JctNodeExit(j) > 0 Then Return RestrictionArea(j)
                     Return Math.Max(CDbl(.SpecificJunctionType.RestrictedAreaSqFt), 0)
                 Case JunctionTypeEnum.SPRAY
                     If .JSpray.LossType = 0 Then Return RestrictionArea(j)

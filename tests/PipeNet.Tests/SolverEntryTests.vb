@@ -654,4 +654,49 @@ Public Class SolverEntryTests
         Assert.InRange(PipeResults(1).Mdot, 0.056047 * 0.999, 0.056047 * 1.001)
     End Sub
 
+    ' Exit orifice J2 of Cd 0.7 and 0.5 in2 (CdA 0.35 in2 = 0.0024306 ft2) at the end of 50 ft of
+    ' 0.1 ft pipe from 20 psia, set in its window: it discharges by the compressible nozzle law
+    ' from its inlet's P0 and T0 (527.67 R), as the spray of SprayStopsAtItsSonicFlow. To 101.325
+    ' kPa (r 0.8205): 0.114110 lbm/s at P0 17.9102 psia (by CdA (2 rho dP)^0.5 0.120960 at
+    ' 17.6557); to 50 kPa (r 0.4275, below 0.5283) its sonic flow at its P0: 0.137449 at 16.9653
+    ' (by CdA (2 rho dP)^0.5 0.176313 at 14.7692).
+    <Fact>
+    Public Sub ExitOrificeByCdStopsAtItsSonicFlow()
+        Dim j As Integer = SolverTests.BuildJunctionModel(JunctionTypeEnum.ORIFICE, 0)
+        SolverTests.SetInWindow(Of OrificeForm)(j, Sub(f)
+                                                       f.OPT_OrificeType_User.Checked = True
+                                                       f.OPT_Loss_Cd.Checked = True
+                                                       f.TXT_Loss.Text = "0.7"
+                                                       f.OPT_FlowAreaType_Area.Checked = True
+                                                       f.TXT_FlowArea.Text = "0.5"
+                                                       f.CMB_FlowAreaUnits.Text = "inches2"
+                                                       GetType(CheckBox).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.CHK_ExitOrifice, {EventArgs.Empty})
+                                                       f.TXT_BackPressure.Text = "101.325"
+                                                       Change_ComboBox_ListIndex(f.CMB_BackPressureUnits, "kPa", False, False, False)
+                                                       f.BTN_OK.PerformClick()
+                                                   End Sub)
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(PipeResults(1).Mdot, 0.11411 * 0.999, 0.11411 * 1.001)
+        Assert.InRange(JctResults(j).PStagIn, 17.9102 - 0.005, 17.9102 + 0.005)
+        Assert.False(JctResults(j).Choked)
+
+        ' the exit pressure lowered to 50 kPa in the window, OK to clearing the results
+        Dialogs.Answer(Of OrificeForm)(Sub(f)
+                                           f.TXT_BackPressure.Text = "50"
+                                           f.BTN_OK.PerformClick()
+                                       End Sub)
+        Dialogs.Answer(Of GeneralOptionsForm)(Sub(f) f.BTN_OK.PerformClick())
+        FORMWorkspace.WorkspaceJctIndex = j
+        OpenSpecWindow()
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(PipeResults(1).Mdot, 0.137449 * 0.999, 0.137449 * 1.001)
+        Assert.InRange(JctResults(j).PStagIn, 16.9653 - 0.005, 16.9653 + 0.005)
+        Assert.True(JctResults(j).Choked)
+    End Sub
+
 End Class

@@ -357,8 +357,9 @@ Public Class SolverTests
     End Sub
 
     ' Exit orifice on one pipe, Cd 0.6 of a 0.0039270 ft2 flow area, exit 14.7 psia: it discharges
-    ' as the spray of the same CdA, K = (0.007854/0.0023562)^2 = 11.111 (not the in-line orifice's
-    ' 4.1667), 0.11895 lbm/s with its inlet at 17.732 psia.
+    ' as the spray of the same CdA (SprayDischargesToItsExitPressure), by the compressible nozzle
+    ' law through its CdA (not the in-line orifice's K 4.1667), 0.111892 lbm/s with its inlet at
+    ' 17.9889 psia.
     <Fact>
     Public Sub ExitOrificeByCdDischargesAsItsCdA()
         Dim j As Integer = BuildJunctionModel(JunctionTypeEnum.ORIFICE, 0)
@@ -378,8 +379,8 @@ Public Class SolverTests
         FORMMDI.MNU_AnalysisRun()
 
         Assert.True(SolverConverged, SolverMessage)
-        Assert.InRange(PipeResults(1).Mdot, 0.11895 * 0.999, 0.11895 * 1.001)
-        Assert.InRange(JctResults(j).PStagIn, 17.732 - 0.002, 17.732 + 0.002)
+        Assert.InRange(PipeResults(1).Mdot, 0.111892 * 0.999, 0.111892 * 1.001)
+        Assert.InRange(JctResults(j).PStagIn, 17.9889 - 0.002, 17.9889 + 0.002)
     End Sub
 
     ' Spray nozzle on one pipe, Cd 0.6 of a 0.0039270 ft2 flow area (CdA 0.0023562 ft2), exit
