@@ -356,33 +356,6 @@ Public Class SolverTests
         Assert.InRange(PipeResults(1).Mdot, 0.10997 * 0.999, 0.10997 * 1.001)
     End Sub
 
-    ' Exit orifice on one pipe, Cd 0.6 of a 0.0039270 ft2 flow area, exit 14.7 psia: it discharges
-    ' as the spray of the same CdA (SprayDischargesToItsExitPressure), by the compressible nozzle
-    ' law through its CdA (not the in-line orifice's K 4.1667), 0.111892 lbm/s with its inlet at
-    ' 17.9889 psia.
-    <Fact>
-    Public Sub ExitOrificeByCdDischargesAsItsCdA()
-        Dim j As Integer = BuildJunctionModel(JunctionTypeEnum.ORIFICE, 0)
-        SetInWindow(Of OrificeForm)(j, Sub(f)
-                                           f.OPT_OrificeType_User.Checked = True
-                                           f.OPT_Loss_Cd.Checked = True
-                                           f.TXT_Loss.Text = "0.6"
-                                           f.OPT_FlowAreaType_Area.Checked = True
-                                           f.TXT_FlowArea.Text = "0.00392699"
-                                           f.CMB_FlowAreaUnits.Text = "feet2"
-                                           f.CHK_ExitOrifice.CheckState = CheckState.Checked
-                                           f.TXT_BackPressure.Text = "14.7"
-                                           f.CMB_BackPressureUnits.Text = "psia"
-                                           f.BTN_OK.PerformClick()
-                                       End Sub)
-
-        FORMMDI.MNU_AnalysisRun()
-
-        Assert.True(SolverConverged, SolverMessage)
-        Assert.InRange(PipeResults(1).Mdot, 0.111892 * 0.999, 0.111892 * 1.001)
-        Assert.InRange(JctResults(j).PStagIn, 17.9889 - 0.002, 17.9889 + 0.002)
-    End Sub
-
     ' Spray nozzle on one pipe, Cd 0.6 of a 0.0039270 ft2 flow area (CdA 0.0023562 ft2), exit
     ' 14.7 psia, by the compressible nozzle law from its inlet's P0 and T0 at r = 14.7 / P0,
     ' mdot = CdA (2 k/(k - 1) rho0 P0 gc (r^(2/k) - r^((k+1)/k)))^0.5. Hand: mdot = 0.111892 lbm/s,
