@@ -232,12 +232,15 @@ Namespace Northwoods.Go
             Invalidate()
         End Sub
 
-        ' An object of another layer of the same document moves into this one to be placed.
+        ' An object of another layer of the same document moves into this one to be placed: it stays
+        ' in the document and in its views' selections, only its layer changes.
         Private Function Take(obj As GoObject) As Boolean
             If obj Is Nothing OrElse obj.mLayer Is Nothing Then Return False
             If obj.mLayer Is Me Then Return True
             If mDocument Is Nothing OrElse obj.mLayer.Document IsNot mDocument Then Return False
-            Add(obj)
+            obj.mLayer.mObjects.Remove(obj)
+            mObjects.Add(obj)
+            obj.mLayer = Me
             Return True
         End Function
 

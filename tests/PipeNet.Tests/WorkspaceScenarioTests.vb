@@ -745,4 +745,26 @@ Public Class WorkspaceScenarioTests
         Assert.Equal({0, 0}, {MaxPipeIndex, MaxJctIndex})
     End Sub
 
+    ' P1 alone (J1 16 psia, J2 14.7 psia) clicked and Edit, Duplicate: the copy P2, drawn one grid
+    ' step below P1 and off the junctions' icons, stays selected and joins no junction, as a pasted
+    ' pipe off the icons does; Analysis, Run then shows the checklist with Pipes and Junctions
+    ' Defined open and runs nothing (it ran P2 in parallel with P1, 0.004834 lbm/s each).
+    <Fact>
+    Public Sub DuplicatedPipeAloneJoinsNoJunction()
+        BuildTwoPressureModel(16, 68, 600, 0.06)
+        Application.DoEvents()
+        Click(New Drawing.PointF((JctCentre(1).X + JctCentre(2).X) / 2, JctCentre(1).Y))
+        FORMMDI.MNU_EditDuplicate()
+        Assert.Equal({2}, Enumerable.Range(1, NumberSelectedPipes).Select(Function(i) PipeObj(SelectPipeArray(i)).Number).ToArray())
+        Assert.Equal({0, 0}, {PipeObj(2).UpstreamJctLabel, PipeObj(2).DownstreamJctLabel})
+        Dim Open As String = ""
+        Dialogs.Answer(Of CheckListForm)(Sub(f)
+                                             Open = String.Join(", ", f.CheckListUC_OnForm.Controls.Cast(Of Control).Where(Function(c) c.ForeColor = Drawing.Color.DarkRed).Select(Function(c) c.Text.Substring(3)))
+                                             f.BTN_Close.PerformClick()
+                                         End Sub)
+        FORMMDI.MNU_AnalysisRun()
+        Assert.Equal("Pipes and Junctions Defined", Open)
+        Assert.False(SolverConverged)
+    End Sub
+
 End Class
