@@ -302,12 +302,12 @@ Partial Friend Class CJctValve
 
         'set the user to solver value based on the variable type
         Select Case LossType
-            ' The loss types as the solver reads them (JunctionLossK): Cv (0) and Kv (7) are copied
-            ' unchanged, a K factor (1) only for a user-sourced valve. Any other loss type leaves
+            ' The loss types as the solver reads them (JunctionLossK): Cv and Kv are copied
+            ' unchanged, a K factor only for a user-sourced valve. Any other loss type leaves
             ' the solver value as it was.
-            Case 0, 7
+            Case enumJctLossType.CvLossType, enumJctLossType.KvLossType
                 mvarSolverLossValue = NewValue
-            Case 1
+            Case enumJctLossType.kLossType
                 If ValveSource = valveSourceEnum.valveSourceUser Then
                     mvarSolverLossValue = NewValue
                 End If
@@ -864,15 +864,14 @@ Partial Friend Class CJctValve
                 'valve loss value
             Case ChangeParamsEnum.prmJctVlvLossValue    'was 23
                 Select Case LossType
-                    Case lossTypeEnum.lossTypeCv, lossTypeEnum.lossTypeLinLossCoeff, lossTypeEnum.lossTypeKv
+                    Case enumJctLossType.CvLossType, enumJctLossType.kLossType, enumJctLossType.KvLossType
                         NewData = LossValueUser
                         ChangeSingleValue(ChangeCode, NewSingleParam, NewData, ChangeJctSpecificParams)
                         If ChangeJctSpecificParams = ChangeObjErrorEnum.chngerrNone Then
-                            ' The loss value must be positive. Zero is allowed only for the linear
-                            ' loss coefficient type.
+                            ' The loss value must be positive. Zero is allowed only for a K factor.
                             If NewData > 0 Then
                                 LossValueUser = NewData
-                            ElseIf NewData = 0 And LossType = lossTypeEnum.lossTypeLinLossCoeff Then
+                            ElseIf NewData = 0 And LossType = enumJctLossType.kLossType Then
                                 LossValueUser = NewData
                             Else
                                 ChangeJctSpecificParams = ChangeObjErrorEnum.chngerrParamValueInvalid

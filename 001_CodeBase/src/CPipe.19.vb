@@ -247,6 +247,7 @@ Partial Friend Class CPipe
             OriginalMaterial = Material
             OriginalSize = Size
             OriginalType = MaterialType
+            OriginalID = mvarID
         End If
 
         If IsPipeDiscreteOrDependent Then
@@ -256,6 +257,7 @@ Partial Friend Class CPipe
                 Material = OriginalMaterial
                 Size = OriginalSize
                 MaterialType = OriginalType
+                mvarID = OriginalID
             Else
                 ' An empty solver size or type leaves the input value as it is; Material is never
                 ' taken from the solver.
@@ -273,8 +275,8 @@ Partial Friend Class CPipe
             Dim TypeIndex As Integer
             GetPipeMST(Material, Size, MaterialType, MaterialIndex, SizeIndex, TypeIndex)
             Dim PipeTypeData As CPipeType
-            ' With no matching type, geometry and dimensions stay unchanged, but the feet values
-            ' below are still refreshed.
+            ' With no matching type, geometry and dimensions stay unchanged here, but the feet
+            ' values below are still refreshed.
             If TypeIndex > 0 Then
                 ' The database ID is carried through feet into the units the pipe already shows,
                 ' so a 6 inch ID on a pipe shown in feet stores 0.5.
@@ -304,8 +306,10 @@ Partial Friend Class CPipe
                     Me.mvarDuctHeightFeet = Me.mvarNonCylinderDimension2 * Convert_To_Feet(Me.mvarNonCylinderDimension2Units)
                 End If
             Else
-                ' Solver values of zero are not copied, so the input feet values are kept.
+                ' Solver values of zero are not copied, so the input feet values are kept. A size
+                ' with no database type (a continuous size range) gives its diameter to the input.
                 If (Me.mvarSolverIDFeet > 0.0#) Then Me.mvarIDFeet = Me.mvarSolverIDFeet
+                If TypeIndex = 0 And Me.mvarSolverIDFeet > 0.0# Then Me.mvarID = CSng(Me.mvarSolverIDFeet * Convert_From_Feet(Me.mvarIDUnits))
                 If (Me.mvarSolverAreaSqFt > 0.0#) Then Me.mvarArea = Me.mvarSolverAreaSqFt
 
                 If Me.Geometry = GeometryEnum.Duct Then

@@ -854,11 +854,12 @@ Friend Class CgscVariable
 
                         Case enumGsc._gscVlvLossFactor
                             Select Case .LossType
-                                ' For Cv and specified-Cv valves, the loss factor is allowed
+                                ' For Cv, specified-Cv and Kv valves, the loss factor is allowed
                                 ' only without an open-percent table, and open percent only
                                 ' with one. The same valve can therefore never offer both.
                                 Case enumJctLossType.CvLossType, _
-                                     enumJctLossType.SpecifiedValveCoefficientCv
+                                     enumJctLossType.SpecifiedValveCoefficientCv, _
+                                     enumJctLossType.KvLossType
                                     If .DoesJctUseOpenPctTable() Then
                                         CheckVariable = False
                                         temp_errorstring = "does not use a constant Cv, Kv or K factor loss model."

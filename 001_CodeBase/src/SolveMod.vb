@@ -376,6 +376,14 @@ Module SolveMod
         Dim UseGA As Boolean
         Dim Violation As Single
 
+        ' A sizing run starts from the model's own sizes, as the first run does, not from those an
+        ' earlier run left to the solver; the network is built again on them.
+        If OptimizationUse = OptimizationUseEnum.OptimizationUseOptimize Then
+            For p As Integer = 1 To MaxPipeIndex
+                If PipeObj(p).IsPipeDiscreteOrDependent Then PipeObj(p).ResetPipeIDandArea()
+            Next p
+            Call BuildNetwork("")
+        End If
         Call SolveNetwork(ShowProgress)
         If SolverError <> SolverErrorEnum.NO_ERRORS Then Exit Sub
         Call StoreResults()

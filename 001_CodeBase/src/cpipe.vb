@@ -239,6 +239,7 @@ Partial Friend Class CPipe
     Private OriginalMaterial As String
     Private OriginalSize As String
     Private OriginalType As String
+    Private OriginalID As Single
 	Public UniquePipeIndex As Integer
 	Public UPipeScale1 As Single
 	Public UPipeScale2 As Single

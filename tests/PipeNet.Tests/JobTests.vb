@@ -101,11 +101,11 @@ Public Class JobTests
         Assert.InRange(CDbl(Sized.TextMatrix(1, Col)), 0.594, 0.606)
     End Sub
 
-    ' The sizing run of SizingRunFindsTheDiameterThatCarriesTheHandFlow with its cost report: the
-    ' starting design, 0.1 ft across, carries more than the hand flow and holds pi/4 x 0.1^2 x 1000
-    ' = 7.854 ft3.
-    <Fact>
-    Public Sub SizingReportGivesTheStartingDesignsObjective()
+    ''' <summary>
+    ''' The sizing run of SizingRunFindsTheDiameterThatCarriesTheHandFlow (a continuous range, no
+    ''' size names) with its cost report.
+    ''' </summary>
+    Private Shared Sub SizeForTheHandFlowWithTheCostReport()
         BuildTwoPressureModel()
         PipeObj(1).ID = 0.1
         FORMMDI.APS_ANS_SizingMode = aps_ans_sizingmodeEnum.aps_ans_sizingmodeNetwork
@@ -139,9 +139,20 @@ Public Class JobTests
         SetOptControlStatus()
         FORMMDI.MNU_AnalysisRun()
         Assert.Empty(Dialogs.Messages)
-        Dim Lines As List(Of String) = FORMOutput.LST_GeneralOutput.Items.Cast(Of Object).Select(Function(o) o.ToString()).ToList()
-        Assert.Contains("Initial design was feasible.", Lines)
-        Assert.Contains("Total Cost Of Items In Sizing (Initial Design) = 7.854  feet3", Lines)
+    End Sub
+
+    ' The sizing run above: the starting design, 0.1 ft across, carries more than the hand flow and
+    ' holds pi/4 x 0.1^2 x 1000 = 7.854 ft3; a second run starts from it again, not from the sized
+    ' 0.05 ft (1.967 ft3).
+    <Fact>
+    Public Sub SizingReportGivesTheStartingDesignsObjective()
+        SizeForTheHandFlowWithTheCostReport()
+        For Run As Integer = 1 To 2
+            If Run = 2 Then FORMMDI.MNU_AnalysisRun()
+            Dim Lines As List(Of String) = FORMOutput.LST_GeneralOutput.Items.Cast(Of Object).Select(Function(o) o.ToString()).ToList()
+            Assert.Contains("Initial design was feasible.", Lines)
+            Assert.Contains("Total Cost Of Items In Sizing (Initial Design) = 7.854  feet3", Lines)
+        Next
     End Sub
 
     ' Sizing for the least material cost, picked on the sizing panel's objective page: pipe 1
@@ -997,16 +1008,7 @@ Public Class JobTests
                 FORMMDI.MNU_AnalysisFluid()
                 Dialogs.Messages.Clear()
             End Sub)
-        Dialogs.Answer(Of NameForm)(Sub(f)
-                                        f.TXT_Name.Text = "S1Sized"
-                                        f.BTN_OK.PerformClick()
-                                    End Sub)
-        FORMMDI.MNU_ViewOptScenario()
-        FORMMDI.MNU_ViewScenarioManager()
-        Dim Tree As TreeView = FORMMDI.ScenarioMgrControl1.TVW_Scenarios
-        Tree.SelectedNode = Tree.Nodes(0).Nodes(0)
-        FORMMDI.ScenarioMgrControl1.LoadSelectedScenario(Tree, True)
-        Assert.StartsWith("S1Sized", Tree.SelectedNode.Text)
+        LoadOptimizedScenario()
         Assert.Equal({"2 inch", "1 inch"}, {PipeObj(PipeIndexFromTag(1)).Size, PipeObj(PipeIndexFromTag(2)).Size})
         Assert.Equal(1.049!, PipeObj(PipeIndexFromTag(2)).ID)
         Assert.True(FORMMDI.ModelReady)
@@ -1017,22 +1019,61 @@ Public Class JobTests
         Assert.InRange(PipeResults(1).Mdot, 0.0004586 * 0.99, 0.0004586 * 1.01)
     End Sub
 
-    ' Air at 70 deg. F from 15.2 psia through pipe 1 (10 ft, 0.1 ft across), a valve of K 1 set in
-    ' its window and pipe 2 (the same) into 14.7 psia carries 0.0664 lbm/s; goal seek on the
-    ' valve's Loss Value for 0.06 lbm/s. Hand (Fanno pipes, smooth, Colebrook; the valve's loss K
-    ' G^2 / (2 rho0 gc) at its inlet stagnation density): pipe 1 from 15.2 to 15.0359 psia, pipe 2
-    ' from 14.8679 to 14.7, K 2.0446 (2.0366 on the static density).
+    ''' <summary>
+    ''' The Output toolbar's Generate Optimized Scenario, named S1Sized, and that scenario loaded in
+    ''' the scenario manager.
+    ''' </summary>
+    Private Shared Sub LoadOptimizedScenario()
+        Dialogs.Answer(Of NameForm)(Sub(f)
+                                        f.TXT_Name.Text = "S1Sized"
+                                        f.BTN_OK.PerformClick()
+                                    End Sub)
+        FORMMDI.MNU_ViewOptScenario()
+        FORMMDI.MNU_ViewScenarioManager()
+        Dim Tree As TreeView = FORMMDI.ScenarioMgrControl1.TVW_Scenarios
+        Tree.SelectedNode = Tree.Nodes(0).Nodes(0)
+        FORMMDI.ScenarioMgrControl1.LoadSelectedScenario(Tree, True)
+        Assert.StartsWith("S1Sized", Tree.SelectedNode.Text)
+    End Sub
+
+    ' The sizing of SizingReportGivesTheStartingDesignsObjective, of a continuous range, sizes the
+    ' pipe to 0.05 ft (hand: laminar, the flow grows as D^4); the optimized scenario holds that
+    ' diameter, not the starting 0.1 ft, and the model keeps its own.
     <Fact>
-    Public Sub GoalSeekSetsTheLossValueOfAValve()
+    Public Sub OptimizedScenarioOfAContinuousRangeHoldsTheSizedDiameter()
+        SizeForTheHandFlowWithTheCostReport()
+        LoadOptimizedScenario()
+        Assert.InRange(PipeObj(1).ID, 0.0495, 0.0505)
+        Dim Tree As TreeView = FORMMDI.ScenarioMgrControl1.TVW_Scenarios
+        Tree.SelectedNode = Tree.Nodes(0)
+        FORMMDI.ScenarioMgrControl1.LoadSelectedScenario(Tree, True)
+        Assert.Equal(0.1!, PipeObj(1).ID)
+    End Sub
+
+    ''' <summary>
+    ''' Air at 70 deg. F from 15.2 psia through pipe 1 (10 ft, 0.1 ft across), a valve J2 whose loss
+    ''' model Loss of value Value is set in its window and pipe 2 (the same) into 14.7 psia.
+    ''' Returns the valve's index.
+    ''' </summary>
+    Private Shared Function BuildValveLine(ByVal Loss As Func(Of ValveForm, RadioButton), ByVal Value As String) As Integer
         Dim J As Integer = BuildLine(JunctionTypeEnum.VALVE, 15.2, 70, 14.7, 10, 0.1)
         Dialogs.Answer(Of ValveForm)(Sub(f)
-                                         f.OPT_Loss_KConstant.Checked = True
-                                         f.TXT_Loss.Text = "1"
+                                         Loss(f).Checked = True
+                                         f.TXT_Loss.Text = Value
                                          f.BTN_OK.PerformClick()
                                      End Sub)
         FORMWorkspace.WorkspaceJctIndex = J
         OpenSpecWindow()
         SetModelStatus(False, True, False)
+        Return J
+    End Function
+
+    ''' <summary>
+    ''' The valve line of BuildValveLine with goal seek on the valve's Loss Value for 0.06 lbm/s in
+    ''' pipe 2, run. Returns the valve's index.
+    ''' </summary>
+    Private Shared Function SeekValveLossValue(ByVal Loss As Func(Of ValveForm, RadioButton), ByVal Value As String) As Integer
+        Dim J As Integer = BuildValveLine(Loss, Value)
         FORMMDI.gscAccess = gscAccessEnum.gscAccessUse
         Dialogs.Answer(Of GSCForm)(
             Sub(f)
@@ -1051,7 +1092,57 @@ Public Class JobTests
         Assert.Empty(Dialogs.Messages)
         Assert.True(SolverConverged, SolverMessage)
         Assert.InRange(PipeResults(2).Mdot, 0.0599, 0.0601)
+        Return J
+    End Function
+
+    ' The valve line with a valve of K 1 carries 0.0664 lbm/s; goal seek on the valve's Loss Value
+    ' for 0.06 lbm/s. Hand (Fanno pipes, smooth, Colebrook; the valve's loss K G^2 / (2 rho0 gc)
+    ' at its inlet stagnation density): pipe 1 from 15.2 to 15.0359 psia, pipe 2 from 14.8679 to
+    ' 14.7, K 2.0446 (2.0366 on the static density).
+    <Fact>
+    Public Sub GoalSeekSetsTheLossValueOfAValve()
+        Dim J As Integer = SeekValveLossValue(Function(f) f.OPT_Loss_KConstant, "1")
         Assert.InRange(JctObj(J).JValve.LossValue(diaChangeEnum.diaSolver), 2.0446 * 0.998, 2.0446 * 1.002)
+    End Sub
+
+    ' The same with a valve of Kv 40, which the goal seek window took for no constant loss model.
+    ' Hand: the K of 2.0446 above on the pipe's 1.2 inches is Cv = sqrt(890.31 d^4 / K) = 30.049
+    ' (Cv the gpm of 60 deg. F water at 1 psi: K Cv^2 = 2 gc 144 (60 A / 0.13368 ft3)^2 / 62.37),
+    ' Kv = Cv / 1.15610 (1 m3/h is 4.40287 gpm, 1 bar 14.5038 psi) = 25.99.
+    <Fact>
+    Public Sub GoalSeekSetsTheKvOfAValve()
+        Dim J As Integer = SeekValveLossValue(Function(f) f.OPT_Loss_KvConstant, "40")
+        Assert.Equal(CInt(enumJctLossType.KvLossType), JctObj(J).JValve.LossType)
+        Assert.InRange(JctObj(J).JValve.LossValue(diaChangeEnum.diaSolver), 25.99 * 0.997, 25.99 * 1.003)
+    End Sub
+
+    ' Import Excel Change Data on the valve line with a valve of K 1: the AFT Transfer sheet's row
+    ' sets junction 2's Loss Value (800) equal to 2.0446, which the log lists as made; the run then
+    ' carries the 0.06 lbm/s of K 2.0446 (GoalSeekSetsTheLossValueOfAValve), not K 1's 0.0664.
+    <Fact>
+    Public Sub ImportExcelChangeDataSetsTheLossValueOfAValve()
+        Dim J As Integer = BuildValveLine(Function(f) f.OPT_Loss_KConstant, "1")
+        Dim Book As String = TempFile("Valve Changes.xlsx")
+        Dim Wb = New Microsoft.Office.Interop.Excel.Application().Workbooks.Add()
+        Dim Sheet As Microsoft.Office.Interop.Excel.Worksheet = Wb.Worksheets(1)
+        Sheet.Name = "AFT Transfer"
+        For Each Cell As Object() In {New Object() {2, "Y"}, New Object() {3, 1}, New Object() {4, 2}, New Object() {5, 800}, New Object() {6, 1}, New Object() {7, "2.0446"}}
+            Sheet.Cells(2, CInt(Cell(0))).Value = Cell(1)
+        Next
+        Wb.SaveAs(Book)
+        Wb.Close(False)
+        Dim Log As New List(Of String)
+        Dialogs.AnswerFile(Book)
+        Dialogs.Answer(Of InfoForm)(Sub(f)
+                                        Log.AddRange(f.LST_Info.Items.Cast(Of Object).Select(Function(i) f.LST_Info.GetItemText(i)))
+                                        f.BTN_Close.PerformClick()
+                                    End Sub)
+        FORMMDI.MNU_FileExcelImport()
+        Assert.Contains("Junction J2 Loss Value set equal to 2.0446", Log)
+        FORMMDI.MNU_AnalysisRun()
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.Equal(2.0446!, JctObj(J).JValve.LossValue(diaChangeEnum.diaSolver))
+        Assert.InRange(PipeResults(2).Mdot, 0.0599, 0.0601)
     End Sub
 
 End Class
