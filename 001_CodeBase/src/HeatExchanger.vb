@@ -175,30 +175,6 @@ Partial Friend Class HeatExchanger
 
     '**********************END VARIABLE DECLARATIONS***********************************************
 
-    Public Sub BreakThermalLink()
-        'breaks thermal link to junction
-        'break link to thermal junction
-        If LinkThermalToHexNumber > 0 Then
-            ' The stored junction number is turned into an index. This also refreshes this
-            ' object's LinkThermalToHexIndex even when no link ends up being broken.
-            LinkThermalToHexIndex = JctIndexFromTag(LinkThermalToHexNumber)
-            ' An index of 0 or less means the number was not found, and nothing is changed.
-            If LinkThermalToHexIndex > 0 Then
-                ' The link is broken only when the linked junction is of type 15 and this object
-                ' has a parent junction. Otherwise the method returns with no change.
-                If JctObj(LinkThermalToHexIndex).JctType = 15 And ParentJctIndex > 0 Then
-                    ' Only the partner's link number is cleared to -1. This junction's own
-                    ' LinkThermalToHexNumber keeps its value.
-                    JctObj(LinkThermalToHexIndex).JHeatExch.LinkThermalToHexNumber = -1
-                    Dim ierror As Integer
-                    ' The partner's defined state is re-evaluated after its link changes. The
-                    ' returned error code is not used.
-                    ierror = JctObj(LinkThermalToHexIndex).IsJctDefined(False, True)
-                End If
-            End If
-        End If
-    End Sub
-
     ''' <summary>
     ''' This copies into this junction only the heat exchanger properties ticked in GEGrid, taking
     ''' them from SourceJct's HeatExchanger. Shared items such as HexType can be set by several

@@ -1218,6 +1218,8 @@ Partial Friend Class HexForm
             FormJctObj.JHeatExch.HeatRateRawDataFileName = TempHeatRawDataObj.RefKey
         End If
 
+        ' A thermal link unticked or moved to another exchanger is broken on its old partner too.
+        If JctObj(CurrentJctIndex).JHeatExch.LinkThermalToHexNumber <> FormJctObj.JHeatExch.LinkThermalToHexNumber Then JctObj(CurrentJctIndex).JHeatExch.BreakThermalLink()
         JctObj(CurrentJctIndex).CopyMeFrom(FormJctObj, 2)
         If FormUsage = specwinUsageEnum.specwinUsageNormal Then DoFinalJctSpecXfer(CurrentJctIndex)
 

@@ -726,6 +726,39 @@ Public Class OutputSummaryTests
             Assert.InRange(Cell(Grid, CInt(Row(0)), "T Stag 2nd Inlet"), Row(2) - 0.005, Row(2) + 0.005)
             Assert.InRange(Cell(Grid, CInt(Row(0)), "T Stag 2nd Outlet"), Row(3) - 0.005, Row(3) + 0.005)
         Next
+
+        ' The link unticked in J4's window (OK to clearing the results), which asks for its own
+        ' second stream: 0.1 lbm/s of cp 1 in at 200 deg. F. Each exchanger takes its own stream
+        ' only (J2 keeps the link's U 60) and neither window shows the link. Hand: J2 NTU 1.38906,
+        ' Cr 0.133317, effectiveness 0.729136, Q = 0.874854 Btu/s, second stream out 350 - Q /
+        ' 0.18 = 345.140 deg. F; J4 NTU 0.926042, Cr 0.359955, effectiveness 0.558262, Q =
+        ' 2.65253 Btu/s, out 200 - Q / 0.1 = 173.475 deg. F.
+        SetInWindow(Of HexForm)(4, Sub(f)
+                                       f.CHK_HeatTransferSecondary.Checked = False
+                                       f.TXT_Thermal_FlowRate.Text = "0.1"
+                                       f.CMB_ThermalUnits_FlowRate.Text = "lbm/sec"
+                                       f.TXT_Thermal_SpecificHeat.Text = "1"
+                                       f.CMB_ThermalUnits_SpecificHeat.Text = "Btu/lbm-R"
+                                       f.TXT_Thermal_InletTemperature.Text = "200"
+                                       f.CMB_ThermalUnits_InletTemperature.Text = "deg. F"
+                                       Dialogs.Answer(Of GeneralOptionsForm)(Sub(g) g.BTN_OK.PerformClick())
+                                       f.BTN_OK.PerformClick()
+                                   End Sub)
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.True(SolverConverged, SolverMessage)
+        Grid = FORMOutput.GRDLST_Summary(OutputForm.summarygridEnum.summarygridHex)
+        For Each Row As Double() In {New Double() {2, 0.874854, 350, 345.14}, New Double() {4, 2.65253, 200, 173.475}}
+            Assert.InRange(Cell(Grid, CInt(Row(0)), "Heat Rate In"), Row(1) - 0.001, Row(1) + 0.001)
+            Assert.InRange(Cell(Grid, CInt(Row(0)), "T Stag 2nd Inlet"), Row(2) - 0.005, Row(2) + 0.005)
+            Assert.InRange(Cell(Grid, CInt(Row(0)), "T Stag 2nd Outlet"), Row(3) - 0.005, Row(3) + 0.005)
+            Dim Linked As Boolean = True
+            SetInWindow(Of HexForm)(CInt(Row(0)), Sub(f)
+                                                      Linked = f.CHK_HeatTransferSecondary.Checked
+                                                      f.BTN_Cancel.PerformClick()
+                                                  End Sub)
+            Assert.False(Linked)
+        Next
     End Sub
 
 End Class
