@@ -900,24 +900,7 @@ Public Class GraphOutputTests
     <Fact>
     Public Sub ImportExcelChangeDataSetsTheCompressorsFixedFlow()
         BuildCompressorLine()
-        Dim Book As String = TempFile("Changes.xlsx")
-        Dim Wb = New Microsoft.Office.Interop.Excel.Application().Workbooks.Add()
-        Dim Sheet As Microsoft.Office.Interop.Excel.Worksheet = Wb.Worksheets(1)
-        Sheet.Name = "AFT Transfer"
-        For Each Row As Object() In {New Object() {2, "0.1"}, New Object() {3, "abc"}}
-            For Each Cell As Object() In {New Object() {2, "Y"}, New Object() {3, 1}, New Object() {4, 2}, New Object() {5, 1701}, New Object() {6, 1}, New Object() {7, Row(1)}}
-                Sheet.Cells(CInt(Row(0)), CInt(Cell(0))).Value = Cell(1)
-            Next
-        Next
-        Wb.SaveAs(Book)
-        Wb.Close(False)
-        Dim Log As New List(Of String)
-        Dialogs.AnswerFile(Book)
-        Dialogs.Answer(Of InfoForm)(Sub(f)
-                                        Log.AddRange(f.LST_Info.Items.Cast(Of Object).Select(Function(i) f.LST_Info.GetItemText(i)))
-                                        f.BTN_Close.PerformClick()
-                                    End Sub)
-        FORMMDI.MNU_FileExcelImport()
+        Dim Log As List(Of String) = ImportJunction2Changes(1701, "0.1", "abc")
         Assert.Contains("Junction J2 Fixed Flow Rate set equal to 0.1", Log)
         Assert.Contains("The following change was made.", Log)
         Assert.Contains(Log, Function(l) l.Contains("row = 3, col = 7 is invalid"))

@@ -1122,22 +1122,7 @@ Public Class JobTests
     <Fact>
     Public Sub ImportExcelChangeDataSetsTheLossValueOfAValve()
         Dim J As Integer = BuildValveLine(Function(f) f.OPT_Loss_KConstant, "1")
-        Dim Book As String = TempFile("Valve Changes.xlsx")
-        Dim Wb = New Microsoft.Office.Interop.Excel.Application().Workbooks.Add()
-        Dim Sheet As Microsoft.Office.Interop.Excel.Worksheet = Wb.Worksheets(1)
-        Sheet.Name = "AFT Transfer"
-        For Each Cell As Object() In {New Object() {2, "Y"}, New Object() {3, 1}, New Object() {4, 2}, New Object() {5, 800}, New Object() {6, 1}, New Object() {7, "2.0446"}}
-            Sheet.Cells(2, CInt(Cell(0))).Value = Cell(1)
-        Next
-        Wb.SaveAs(Book)
-        Wb.Close(False)
-        Dim Log As New List(Of String)
-        Dialogs.AnswerFile(Book)
-        Dialogs.Answer(Of InfoForm)(Sub(f)
-                                        Log.AddRange(f.LST_Info.Items.Cast(Of Object).Select(Function(i) f.LST_Info.GetItemText(i)))
-                                        f.BTN_Close.PerformClick()
-                                    End Sub)
-        FORMMDI.MNU_FileExcelImport()
+        Dim Log As List(Of String) = ImportJunction2Changes(800, "2.0446")
         Assert.Contains("Junction J2 Loss Value set equal to 2.0446", Log)
         FORMMDI.MNU_AnalysisRun()
         Assert.True(SolverConverged, SolverMessage)

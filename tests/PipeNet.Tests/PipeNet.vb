@@ -84,4 +84,30 @@ Friend Module PipeNet
         ModelSavedFlag = False
     End Sub
 
+    ''' <summary>
+    ''' File, Import Excel Change Data of a workbook whose AFT Transfer sheet holds one row for each
+    ''' of Values: junction 2's parameter ParamID set equal to it. Returns the lines of the log.
+    ''' </summary>
+    Friend Function ImportJunction2Changes(ByVal ParamID As Integer, ByVal ParamArray Values() As String) As List(Of String)
+        Dim Book As String = TempFile("Changes.xlsx")
+        Dim Wb = New Microsoft.Office.Interop.Excel.Application().Workbooks.Add()
+        Dim Sheet As Microsoft.Office.Interop.Excel.Worksheet = Wb.Worksheets(1)
+        Sheet.Name = "AFT Transfer"
+        For Row As Integer = 0 To Values.Length - 1
+            For Each Cell As Object() In {New Object() {2, "Y"}, New Object() {3, 1}, New Object() {4, 2}, New Object() {5, ParamID}, New Object() {6, 1}, New Object() {7, Values(Row)}}
+                Sheet.Cells(Row + 2, CInt(Cell(0))).Value = Cell(1)
+            Next
+        Next
+        Wb.SaveAs(Book)
+        Wb.Close(False)
+        Dim Log As New List(Of String)
+        Dialogs.AnswerFile(Book)
+        Dialogs.Answer(Of InfoForm)(Sub(f)
+                                        Log.AddRange(f.LST_Info.Items.Cast(Of Object).Select(Function(i) f.LST_Info.GetItemText(i)))
+                                        f.BTN_Close.PerformClick()
+                                    End Sub)
+        FORMMDI.MNU_FileExcelImport()
+        Return Log
+    End Function
+
 End Module
