@@ -197,8 +197,8 @@ Module SolveMod
     Private ElemArea() As Double
     Private ElemMdot() As Double
     Private ElemFf() As Double
-    Private ElemState() As Integer 'control, relief or check valve state that the element's end pressures call for (ControlValveFlow, ReliefValveFlow, ElementFlow)
-    Private ElemHeld() As Integer 'relief valve: the state it is held in, 0 closed (at the start), 1 holding its set pressure, 2 fully open (ReliefValveFlow); check valve: 0 open (at the start), 1 closed
+    Private ElemState() As Integer 'control, relief or check valve or compressor on its curve: state that the element's end pressures call for (ControlValveFlow, ReliefValveFlow, ElementFlow)
+    Private ElemHeld() As Integer 'relief valve: the state it is held in, 0 closed (at the start), 1 holding its set pressure, 2 fully open (ReliefValveFlow); check valve or compressor on its curve: 0 open (at the start), 1 closed
     Private ElemCdA() As Double 'junction loss: its CdA for sonic choking, ft2 (JctChokeArea)
     Private ElemChoked() As Boolean 'pipe or junction loss passing its sonic flow at its last flow (PipeFlow, ChokedJctFlow)
     Private PipeElem() As Integer
@@ -728,7 +728,8 @@ Module SolveMod
     ''' element to it; a tee or wye with the detailed loss model, a branch with a K for any of
     ''' its pipes and an assigned flow with a loss factor get a node at each pipe's end, joined to
     ''' their own node by a leg element that takes the loss of that leg (UpdateTeeLosses). A
-    ''' junction closed by its special condition (IsJctClosed) gets no element.
+    ''' junction closed by its special condition (IsJctClosed) gets no element; a check valve with
+    ''' no loss gets one (ElementFlow).
     ''' </summary>
     Private Function BuildNetwork(ByRef Msg As String) As Boolean
         Dim j, p, n, e As Integer
@@ -849,7 +850,9 @@ Module SolveMod
             'pressure reducing, pressure sustaining, flow control and constant pressure drop valves
             Dim IsControl As Boolean = JctObj(j).JctType = JunctionTypeEnum.CONTROL_VALVE AndAlso JctObj(j).JControlValve.ValveType <= 3 AndAlso Not IsOpen
             Dim IsRelief As Boolean = JctObj(j).JctType = JunctionTypeEnum.RELIEF_VALVE AndAlso JctObj(j).JReliefValve.ValveType <> 3 AndAlso Not IsOpen
-            If K > 0 Or IsLaw Or IsPump Or IsControl Or IsRelief Or IsJctClosed(j) Then
+            'a check valve with no loss still closes against its direction
+            Dim IsCheck As Boolean = JctObj(j).JctType = JunctionTypeEnum.CHECK_VALVE AndAlso Not IsOpen
+            If K > 0 Or IsLaw Or IsPump Or IsControl Or IsRelief Or IsCheck Or IsJctClosed(j) Then
                 InPipe = JctObj(j).PipeIndex(1)
                 OutPipe = JctObj(j).PipeIndex(2)
                 If PipeObj(OutPipe).DownstreamJctIndex = j And PipeObj(InPipe).UpstreamJctIndex = j Then
@@ -1314,8 +1317,9 @@ Module SolveMod
     ''' Pm, g the System Properties' gravity; with its rotation the body force of PipeBodyForce in
     ''' place of (g/gc) dz). A junction loss uses
     ''' dP = K G^2 / (2 rho_up gc), or its pressure drop law (LawFlow); a pump gives its flow by
-    ''' PumpFlow, a control valve by ControlValveFlow and a relief valve by ReliefValveFlow from
-    ''' the flow of its fully open loss (a steep line when it has none); a check valve held closed
+    ''' PumpFlow (one OnCurve held closed as a check valve past its shut-off rise), a control
+    ''' valve by ControlValveFlow and a relief valve by ReliefValveFlow from the flow of its fully
+    ''' open loss (a steep line when it has none, as a check valve's); a check valve held closed
     ''' (ElemHeld) passes none; a tee or wye leg is a steep line about its loss (ElemOffset). A
     ''' junction loss passes at most the sonic flow of its CdA (ChokedJctFlow).
     ''' </summary>
@@ -1325,7 +1329,11 @@ Module SolveMod
 
         A = ElemArea(e)
         If A <= 0 Then Return 0
-        If ElemKind(e) = 3 Then Return PumpFlow(ElemObj(e), Pa, Pb)
+        If ElemKind(e) = 3 Then
+            Mdot = PumpFlow(ElemObj(e), Pa, Pb)
+            If OnCurve(e) Then ElemState(e) = If(Mdot < 0, 1, 0)
+            Return If(ElemHeld(e) = 1, 0, Mdot)
+        End If
         If ElemKind(e) = 6 Then Return CV_CONDUCTANCE * (Pa - Pb - ElemOffset(e))
         PaF = Math.Max(Pa, 0.0001) * 144
         PbF = Math.Max(Pb, 0.0001) * 144
@@ -1335,7 +1343,7 @@ Module SolveMod
                 Mdot = LawFlow(e, Pa, Pb)
             ElseIf ElemK(e) <= 0 Then
                 Mdot = 0
-                If ElemKind(e) >= 4 Then Mdot = CV_CONDUCTANCE * (Pa - Pb)
+                If ElemKind(e) >= 4 Or JctObj(ElemObj(e)).JctType = JunctionTypeEnum.CHECK_VALVE Then Mdot = CV_CONDUCTANCE * (Pa - Pb)
             ElseIf PaF >= PbF Then
                 Tup = NodeT(ElemFrom(e))
                 RhoUp = FluidDensity(PaF / 144, Tup)
@@ -1682,7 +1690,8 @@ Module SolveMod
     ''' fixed head rise (3), pressure rise (4) or compression ratio (5) is held by a steep line
     ''' (CV_CONDUCTANCE) about that outlet pressure. A curve (0) gives the flow at which its rise
     ''' (PumpRise at the speed SpeedSolver) is Pb - Pa, by bisection on the curve falling with
-    ''' flow, and no flow when the outlet is at or above the shut-off rise. A controlled curve
+    ''' flow, and past its shut-off rise a steep line about it (ElementFlow holds the station
+    ''' closed when it solves there: no flow). A controlled curve
     ''' (variable speed, ControlType 1 volumetric flow, 2 mass flow, 4 discharge pressure, 6
     ''' suction pressure) holds its set flow, or its pressure by a steep line; with ControlIfExceeded
     ''' 1 it controls only when the set point is exceeded at the entered speed and 2 only when that
@@ -1713,7 +1722,7 @@ Module SolveMod
             Case 2 : MSet = Pump.PumpControlFlow
             Case 4 : MSet = CV_CONDUCTANCE * (Pump.PumpControlPressure(CSng(PumpDynPressure(j, JctNodeOut(j)))) - Pb)
             Case 6 : MSet = CV_CONDUCTANCE * (Pa - Pump.PumpControlPressure(CSng(PumpDynPressure(j, JctNodeIn(j)))))
-            Case Else : Return MCurve
+            Case Else : Return If(MCurve > 0, MCurve, Math.Min(CV_CONDUCTANCE * (PumpRise(j, 0, Pa) - DP), 0))
         End Select
         'the set point is exceeded at the entered speed when that gives more flow (less for a
         'suction pressure, which more flow would lower)
@@ -1722,6 +1731,11 @@ Module SolveMod
             Case 2 : Return If(Pump.ControlType = 6, Math.Min(MSet, MCurve), Math.Max(MSet, MCurve))
         End Select
         Return MSet
+    End Function
+
+    ''' <summary>True when element e is a pump or compressor on its curve at its entered speed.</summary>
+    Private Function OnCurve(ByVal e As Integer) As Boolean
+        Return ElemKind(e) = 3 AndAlso JctObj(ElemObj(e)).JPump.PumpType = 0 AndAlso JctObj(ElemObj(e)).JPump.ControlType = 0
     End Function
 
     ''' <summary>
@@ -1795,8 +1809,8 @@ Module SolveMod
     ''' within the pressure tolerance and the largest node imbalance, relative to the flow through
     ''' the node (or to 1E-10 lbm/sec over the tolerance, the flow ElementFlow resolves, when that
     ''' is larger), is within the flow tolerance (SolutionData), and every control, relief and
-    ''' check valve is in the state that the converged pressures call for (ElemState; else it goes
-    ''' on in that state).
+    ''' check valve and compressor on its curve is in the state that the converged pressures call
+    ''' for (ElemState; else it goes on in that state).
     ''' The Solution Control's tolerances decide it: by each tolerance's type (absolute, relative,
     ''' either or both) the largest pressure change, node imbalance (an absolute flow tolerance in
     ''' volume flow units at each node's density) and change of a node's stagnation temperature
@@ -1957,7 +1971,7 @@ Module SolveMod
                     End If
                 Next n
                 'a pump curve more than 1 percent below its shut-off rise goes at most half way to it
-                '(the curve's slope there would overshoot, and past it the flow has no slope)
+                '(the curve's slope there would overshoot it)
                 For e = 1 To NumElems
                     If ElemKind(e) = 3 AndAlso JctObj(ElemObj(e)).JPump.PumpType = 0 AndAlso JctObj(ElemObj(e)).JPump.ControlType = 0 Then
                         Dim StepA As Double = If(NodeEqn(ElemFrom(e)) > 0, dP(NodeEqn(ElemFrom(e))), 0)
@@ -2064,7 +2078,8 @@ Module SolveMod
     ''' Energy balance: the stagnation temperature of a free node is the flow-weighted mean of the
     ''' stagnation temperatures of all streams entering it, a pipe's at its outlet with its heat
     ''' (ElemOutletT), a stream through a pump or compressor raised by its compression
-    ''' (CompressorTempRise), within the Solution Control's temperature limits; the node
+    ''' (CompressorTempRise; none back through one OnCurve, whose reverse flow past its shut-off
+    ''' only leads to its closing), within the Solution Control's temperature limits; the node
     ''' downstream of a heat exchanger (its own node, or the outlet of its loss element) takes its
     ''' heat (HeatExchangerOutletT), and HeatTIn keeps the temperature flowing into that heat.
     ''' Repeated until the temperatures settle (a node's inflow may come from another free node).
@@ -2099,7 +2114,7 @@ Module SolveMod
                 If ElemMdot(e) > 0 Then
                     SumM(ElemTo(e)) += ElemMdot(e)
                     SumMT(ElemTo(e)) += ElemMdot(e) * (ElemOutletT(e, ElemFrom(e)) + If(ElemKind(e) = 3, CompressorTempRise(ElemObj(e), ElemMdot(e), ElemFrom(e), ElemTo(e)), 0))
-                ElseIf ElemMdot(e) < 0 Then
+                ElseIf ElemMdot(e) < 0 And Not OnCurve(e) Then
                     SumM(ElemFrom(e)) -= ElemMdot(e)
                     SumMT(ElemFrom(e)) -= ElemMdot(e) * ElemOutletT(e, ElemTo(e))
                 End If

@@ -44,7 +44,7 @@ Public Class SolverEntryTests
     ' window, where the rise or loss column's parameter and units rows are set to Rows (when
     ' given, their lists closed on those items), the Points (flow, rise or loss) are typed and
     ' fitted, and OK is pressed.
-    Private Shared Sub SetCurveInWindow(Of T As Form)(ByVal j As Integer, ByVal Act As Action(Of T), ByVal Points As String()(), Optional ByVal Rows As String() = Nothing)
+    Friend Shared Sub SetCurveInWindow(Of T As Form)(ByVal j As Integer, ByVal Act As Action(Of T), ByVal Points As String()(), Optional ByVal Rows As String() = Nothing)
         Dialogs.Answer(Of T)(Act)
         Dialogs.Answer(Of CurveFitConfigurationForm)(
             Sub(f)

@@ -921,4 +921,91 @@ Public Class SolverTests
         Assert.InRange(PipeResults(1).Mdot - PipeResults(2).Mdot - PipeResults(3).Mdot, -0.00005 * 0.108405, 0.00005 * 0.108405)
     End Sub
 
+    ' Three compressors in series, J2, J3 and J4, each with the head curve H = 1200 - 20000 mdot^2
+    ' (meters, lbm/sec; the points (0, 1200), (0.1, 1000), (0.2, 400)) typed in its curve window,
+    ' adiabatic, J1 and J5 at 14.7 psia, four pipes of 50 ft x 0.1 ft (stopped at "no flow path"
+    ' when an iterate passed two shut-offs, or ran on with a choked pipe before one). Hand, as
+    ' CompressorHeadCurveInMetresGivesItsRise: the flow at which the rises rho1 g H / gc (each
+    ' raising its outlet to T1 r^(0.4/1.4), at which the next pipe carries the gas) make up the
+    ' pipes' isothermal losses: 0.073190 lbm/s, J2 13.4368 -> 15.1481, J3 13.8742 -> 15.5817, J4
+    ' 14.2962 -> 15.9983 psia at 582.90 R (two in series 0.070101, one 0.061628).
+    <Fact>
+    Public Sub CompressorsInSeriesOnTheirCurvesSolve()
+        Dim Api As New AFTAPI.AFTAPIService
+        For Tag As Integer = 1 To 5
+            Assert.Equal("", Api.AFTAPIAddJctByCoords(If(Tag Mod 4 = 1, JunctionTypeEnum.PRESSURE_KNOWN, JunctionTypeEnum.PUMP), Tag, 150 * Tag, 100))
+            If Tag > 1 Then Assert.Equal("", Api.AFTAPIAddPipe(Tag - 1, Tag - 1, Tag))
+        Next Tag
+        AutoConnectAll(False)
+        For Each Tag As Integer In {1, 5}
+            With JctObj(JctIndexFromTag(Tag))
+                .JPresKnown.Pressure = 14.7 : .JPresKnown.PressureUnits = "psia" : .JPresKnown.Temperature = 68 : .JPresKnown.TemperatureUnits = "deg. F"
+                .IsJctDefined(False, False)
+            End With
+        Next
+        For p As Integer = 1 To 4
+            PipeObj(p).LengthUnits = "feet" : PipeObj(p).AddLengthSegment(50) : PipeObj(p).IDUnits = "feet" : PipeObj(p).ID = 0.1 : PipeObj(p).IsPipeDefined(True)
+        Next p
+        ReDim SystemData.ProjectFluid(1)
+        SystemData.ProjectFluid(1) = New CFluid With {.FluidName = "air"}
+        SystemData.NumberOfProjectFluids = 1
+        SolutionData.SolutionMethod = 7
+        SolutionData.IsothermalTemperatureUnits = "None"
+        SetModelStatus(False, True, False)
+        For Tag As Integer = 2 To 4
+            SolverEntryTests.SetCurveInWindow(Of PumpForm)(JctIndexFromTag(Tag), Sub(f)
+                                                                                   f.BTN_PumpConfig.PerformClick()
+                                                                                   f.BTN_OK.PerformClick()
+                                                                               End Sub, {New String() {"0", "1200"}, New String() {"0.1", "1000"}, New String() {"0.2", "400"}}, {"Head", "meters"})
+        Next Tag
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.True(SolverConverged, SolverMessage)
+        For p As Integer = 1 To 4
+            Assert.InRange(PipeResults(p).Mdot, 0.07319 * 0.999, 0.07319 * 1.001)
+        Next p
+        Dim Hand()() As Double = {New Double() {2, 13.4368, 15.1481}, New Double() {3, 13.8742, 15.5817}, New Double() {4, 14.2962, 15.9983}}
+        For Each Jct As Double() In Hand
+            Assert.InRange(JctResults(JctIndexFromTag(CInt(Jct(0)))).PStagIn, Jct(1) - 0.002, Jct(1) + 0.002)
+            Assert.InRange(JctResults(JctIndexFromTag(CInt(Jct(0)))).PStagOut, Jct(2) - 0.002, Jct(2) + 0.002)
+        Next
+        Assert.InRange(JctResults(JctIndexFromTag(4)).TStagOut, 582.9 - 0.05, 582.9 + 0.05)
+    End Sub
+
+    ' A check valve with no loss (K 0 in its window) between pipes 1 and 2, pointing from J1 to
+    ' J3: with J1 at 14.7 and J3 at 20 psia, against its direction, it passes no flow (it had no
+    ' element and let the gas back); with J1 at 20 and J3 at 14.7 psia it passes the flow of the
+    ' two pipes alone, 100 ft of 0.1 ft by the isothermal law: 0.123277 lbm/s, J2 17.5655 psia on
+    ' both sides.
+    <Fact>
+    Public Sub CheckValveWithNoLossClosesAgainstItsDirection()
+        For Each Reversed As Boolean In {True, False}
+            If MaxJctIndex > 0 Then
+                ModelSavedFlag = True
+                FORMMDI.MNU_FileNew()
+            End If
+            Dim j As Integer = BuildJunctionModel(JunctionTypeEnum.CHECK_VALVE, 1)
+            JctObj(JctIndexFromTag(1)).JPresKnown.Pressure = If(Reversed, 14.7!, 20.0!)
+            JctObj(JctIndexFromTag(3)).JPresKnown.Pressure = If(Reversed, 20.0!, 14.7!)
+            SetInWindow(Of CheckValveForm)(j, Sub(f)
+                                                  f.OPT_Loss_KConstant.Checked = True
+                                                  f.TXT_Loss.Text = "0"
+                                                  f.BTN_OK.PerformClick()
+                                              End Sub)
+
+            FORMMDI.MNU_AnalysisRun()
+
+            Assert.True(SolverConverged, SolverMessage)
+            If Reversed Then
+                Assert.InRange(PipeResults(1).Mdot, -0.000001, 0.000001)
+                Assert.InRange(PipeResults(2).Mdot, -0.000001, 0.000001)
+            Else
+                Assert.InRange(PipeResults(2).Mdot, 0.123277 * 0.999, 0.123277 * 1.001)
+                Assert.InRange(JctResults(j).PStagIn, 17.5655 - 0.002, 17.5655 + 0.002)
+                Assert.InRange(JctResults(j).PStagOut, 17.5655 - 0.002, 17.5655 + 0.002)
+            End If
+        Next Reversed
+    End Sub
+
 End Class
