@@ -103,8 +103,8 @@ Partial Friend Class CJctPump
     ' Returns Head Rise Across Pump/Compressor
     Public Function CalcHeadRise(ByRef LocalConfig As Integer, ByRef Flowrate As Double, Optional ByRef Density As Single = 62.375F, Optional ByRef LocalG As Single = 1.0F) As Double
 
-        Dim HeadRise As Single
-        Dim PressureRise As Single
+        Dim HeadRise As Double
+        Dim PressureRise As Double
         Dim i As Integer
         Dim H As Single
         Dim RawDataIndex As Integer
@@ -140,7 +140,7 @@ Partial Friend Class CJctPump
             ' psid and then to feet of fluid using Density and LocalG.
             Select Case PressureType
                 Case 1
-                    PressureRise = UNITS.ConvertPressure(HeadRise, PressureUnits, "psid", -1.0F)
+                    PressureRise = HeadRise * UNITS.Convert_To_psid(PressureUnits)
                     'PressureRise is converted to feet of fluid having specified density
                     HeadRise = PressureRise / (Density * LocalG * 0.0002158399718807119 * 32.17404)
 

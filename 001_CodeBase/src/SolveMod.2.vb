@@ -634,7 +634,7 @@ Partial Module SolveMod
     ''' density at the inlet from the last solution with UseInletDensity, and else (or before any
     ''' solution) the ideal-gas density at 14.696 psia and 527.67 deg. R.
     ''' </summary>
-    Public Function CompressorDP(ByVal JctIndex As Integer, ByVal Mdot As Double, Optional ByVal PressureRise As Boolean = True, Optional ByVal Speed As Single = -1, Optional ByVal UseJunctionSpeed As Boolean = True, Optional ByVal UseInletDensity As Boolean = True, Optional ByVal Density As Single = -1) As Single
+    Public Function CompressorDP(ByVal JctIndex As Integer, ByVal Mdot As Double, Optional ByVal PressureRise As Boolean = True, Optional ByVal Speed As Single = -1, Optional ByVal UseJunctionSpeed As Boolean = True, Optional ByVal UseInletDensity As Boolean = True, Optional ByVal Density As Single = -1) As Double
         Dim Pump As CJctPump
         Dim Rho As Double = Density
         Dim Ratio As Double = 1
@@ -667,8 +667,8 @@ Partial Module SolveMod
         'a curve of head in its own length units (CalcHeadRise gives a pressure curve's in feet)
         If Pump.PressureType = 0 And UnitsExist(Pump.PressureUnits) Then Head = Head * Convert_To_Feet(Pump.PressureUnits)
 
-        If PressureRise Then Return CSng(Head * Rho * G / GC / 144.0)
-        Return CSng(Head)
+        If PressureRise Then Return Head * Rho * G / GC / 144.0
+        Return Head
     End Function
 
     ''' <summary>

@@ -947,6 +947,28 @@ Public Class SolverTests
         Assert.InRange(JctResults(JctIndexFromTag(4)).TStagOut, 582.9 - 0.05, 582.9 + 0.05)
     End Sub
 
+    ' Compressor J2 on the pressure rise curve dP = 10 - mdot^2 (psid, lbm/sec; the points (0, 10),
+    ' (1, 9), (2, 6) typed in its curve window) from J1 at 14.7 to J3 at 24.3 psia, near its
+    ' shut-off (its rise, in single precision, moved in steps of 1.6E-5 lbm/s of flow here, and the
+    ' run did not converge). Hand, as CompressorHeadCurveInMetresGivesItsRise (Sutherland's
+    ' viscosity in pipe 2 at 613.14 R): 0.029096 lbm/s, J2 14.4670 -> 24.4661 psia.
+    <Fact>
+    Public Sub CompressorNearItsShutOffSolves()
+        Dim j As Integer = BuildJunctionModel(JunctionTypeEnum.PUMP, 1)
+        JctObj(JctIndexFromTag(1)).JPresKnown.Pressure = 14.7
+        JctObj(JctIndexFromTag(3)).JPresKnown.Pressure = 24.3
+        SolverEntryTests.SetCurveInWindow(Of PumpForm)(j, Sub(f)
+                                                             f.BTN_PumpConfig.PerformClick()
+                                                             f.BTN_OK.PerformClick()
+                                                         End Sub, {New String() {"0", "10"}, New String() {"1", "9"}, New String() {"2", "6"}}, {"Pressure", "psid"})
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(PipeResults(2).Mdot, 0.029096 * 0.999, 0.029096 * 1.001)
+        Assert.InRange(JctResults(j).PStagIn, 14.467 - 0.002, 14.467 + 0.002)
+    End Sub
+
     ' A check valve with no loss (K 0 in its window) between pipes 1 and 2, pointing from J1 to
     ' J3: with J1 at 14.7 and J3 at 20 psia, against its direction, it passes no flow (it had no
     ' element and let the gas back); with J1 at 20 and J3 at 14.7 psia it passes the flow of the
