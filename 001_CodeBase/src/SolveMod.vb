@@ -1987,7 +1987,7 @@ Module SolveMod
                 'a pump curve more than 1 percent below its shut-off rise goes at most half way to it
                 '(the curve's slope there would overshoot it)
                 For e = 1 To NumElems
-                    If ElemKind(e) = 3 AndAlso JctObj(ElemObj(e)).JPump.PumpType = 0 AndAlso JctObj(ElemObj(e)).JPump.ControlType = 0 Then
+                    If OnCurve(e) Then
                         Dim StepA As Double = If(NodeEqn(ElemFrom(e)) > 0, dP(NodeEqn(ElemFrom(e))), 0)
                         Dim StepB As Double = If(NodeEqn(ElemTo(e)) > 0, dP(NodeEqn(ElemTo(e))), 0)
                         Dim ShutOff As Double = PumpRise(ElemObj(e), 0, NodeP(ElemFrom(e)))
