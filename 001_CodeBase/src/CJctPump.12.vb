@@ -106,7 +106,7 @@ Partial Friend Class CJctPump
         Dim HeadRise As Double
         Dim PressureRise As Double
         Dim i As Integer
-        Dim H As Single
+        Dim H As Double
         Dim RawDataIndex As Integer
 
         HeadRise = 0.0F
@@ -126,7 +126,7 @@ Partial Friend Class CJctPump
                     Next i
 
                 Case 2
-                    H = CType(Flowrate, Single)
+                    H = Flowrate
                     RawDataIndex = COMPDATA.RawDataManager.GetDataSetIndex(mvarPumpConfig(LocalConfig).RawDataFileName)
                     If RawDataIndex > 0 Then
                         If COMPDATA.RawDataManager(RawDataIndex).NumDataPoints > 1 Then

@@ -257,13 +257,9 @@ NextDimIndex:
 
             'the original TempDataObj is 'secondary' - parse the built object
             I = 1
-            ' Parsing starts at position 1 of the built string. After this branch the caller's
-            ' TempRawDataObj is set to Nothing through the ByRef parameter, while the rewrite
-            ' branch below leaves it set.
+            ' Parsing starts at position 1 of the built string. The caller's TempRawDataObj keeps
+            ' the new key in RefKey.
             RawDataManager(NewRawDataObjIndex).ParseDataSetData((AllDataString), I, True)
-
-            'Done with temp object
-            TempRawDataObj = Nothing
         Else
             'Data is set as an re-write of the existing data set.
 

@@ -132,7 +132,7 @@ Friend Class CRawDataSet
     ''' or no rows returns GetSpecialOutputFlags(3, False). A single row returns its y for any x.
     ''' ActualXValueUsed is also set.
     ''' </summary>
-    Public Function GetInterpolatedValue(ByRef IndependentValue As Single, Optional ByRef YDataColumn As Integer = 1, Optional ByRef AllowExtrapolation As Boolean = True, Optional ByRef ForceToNextHighest As Object = False, Optional ByRef StartIndex As Integer = 0) As Single
+    Public Function GetInterpolatedValue(ByRef IndependentValue As Double, Optional ByRef YDataColumn As Integer = 1, Optional ByRef AllowExtrapolation As Boolean = True, Optional ByRef ForceToNextHighest As Object = False, Optional ByRef StartIndex As Integer = 0) As Double
         'NOTES: Returns the interpolated value to the DP V2V value
         'This should be identical to the function with the same name
         'in FashMod, however it is using certain class variables
@@ -142,7 +142,7 @@ Friend Class CRawDataSet
         Dim MIndex As Integer
         Dim NewStartIndex As Integer
         Dim ExtrapolationTookPlace As Boolean
-        Dim Result As Single
+        Dim Result As Double
 
         If EXE_Mode Then On Error Resume Next
 

@@ -969,6 +969,52 @@ Public Class SolverTests
         Assert.InRange(JctResults(j).PStagIn, 14.467 - 0.002, 14.467 + 0.002)
     End Sub
 
+    ' The compressor of CompressorNearItsShutOffSolves with its curve as the raw data points of
+    ' 10 - mdot^2 psid at mdot 0, 0.05, ..., 0.3 lbm/sec (Interpolated X-Y Data in its curve window;
+    ' the window warns, as for a fit, that the curve does not close off the first quadrant): the
+    ' data set was never given to the compressor (no rise, no flow), and its interpolated rise, in
+    ' single precision, moved in steps of 1.9E-5 lbm/s of flow (the run did not converge). Hand, as
+    ' there, on the straight line between the points: 0.029071 lbm/s, J2 14.4673 -> 24.4659 psia.
+    <Fact>
+    Public Sub CompressorOnRawDataPointsSolves()
+        Dim j As Integer = BuildJunctionModel(JunctionTypeEnum.PUMP, 1)
+        JctObj(JctIndexFromTag(1)).JPresKnown.Pressure = 14.7
+        JctObj(JctIndexFromTag(3)).JPresKnown.Pressure = 24.3
+        Dialogs.Answer(Of PumpForm)(Sub(f)
+                                        f.BTN_PumpConfig.PerformClick()
+                                        f.BTN_OK.PerformClick()
+                                    End Sub)
+        Dialogs.Answer(Of CurveFitConfigurationForm)(
+            Sub(f)
+                PipeFormsTests.ShowTabOf(f.GRD_Data, f.TAB_Data)
+                For Row As Integer = 1 To 2
+                    f.GRD_Data.StartEditing(Row, 2)
+                    Dim Combo As ComboBox = CType(f.GRD_Data.Editor, ComboBox)
+                    Combo.SelectedIndex = Combo.FindStringExact({"Pressure", "psid"}(Row - 1))
+                    GetType(ComboBox).GetMethod("OnDropDownClosed", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Combo, {EventArgs.Empty})
+                Next
+                For i As Integer = 0 To 6
+                    f.GRD_Data.StartEditing(3 + i, 1)
+                    f.GRD_Data.EditText = (0.05 * i).ToString(Globalization.CultureInfo.InvariantCulture)
+                    f.GRD_Data.FinishEditing(True)
+                    f.GRD_Data.StartEditing(3 + i, 2)
+                    f.GRD_Data.EditText = (10 - (0.05 * i) ^ 2).ToString(Globalization.CultureInfo.InvariantCulture)
+                    f.GRD_Data.FinishEditing(True)
+                Next
+                f.LST_CurveFitType.SelectedIndex = f.LST_CurveFitType.AFTListGetIndex(curvefittypeEnums.curvefittypeXYInterpolation)
+                f.BTN_PerformCurveFit.PerformClick()
+                f.BTN_OK.PerformClick()
+            End Sub)
+        FORMWorkspace.WorkspaceJctIndex = j
+        OpenSpecWindow()
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(PipeResults(2).Mdot, 0.029071 * 0.999, 0.029071 * 1.001)
+        Assert.InRange(JctResults(j).PStagOut, 24.4659 - 0.002, 24.4659 + 0.002)
+    End Sub
+
     ' A check valve with no loss (K 0 in its window) between pipes 1 and 2, pointing from J1 to
     ' J3: with J1 at 14.7 and J3 at 20 psia, against its direction, it passes no flow (it had no
     ' element and let the gas back); with J1 at 20 and J3 at 14.7 psia it passes the flow of the
