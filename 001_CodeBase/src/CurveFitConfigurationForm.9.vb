@@ -77,8 +77,9 @@ Partial Friend Class CurveFitConfigurationForm
                 TempVal = CSng(CommonNumbers.Maximum(TempVal, CommonNumbers.MaxMinSet(nArray, X, MaxMinEnum.MaxFlag, Nothing)))
             End If
 
-            If ColCurveFitConstants(ColIndex).curveFitType = curvefittypeEnums.curvefittypeXYInterpolation Then
+            If getCurveType() = curvefittypeEnums.curvefittypeXYInterpolation Then
                 'Just a XY Statement for the interpolation so just store the value
+                ColCurveFitConstants(ColIndex).curveFitType = getCurveType()
                 mvarMinGraphX = CSng(CommonNumbers.MaxMinSet(nArray, X, MaxMinEnum.MinFlag, Nothing))
                 DataPoints(ColIndex) = True
             Else

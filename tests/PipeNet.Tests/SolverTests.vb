@@ -970,11 +970,12 @@ Public Class SolverTests
     End Sub
 
     ' The compressor of CompressorNearItsShutOffSolves with its curve as the raw data points of
-    ' 10 - mdot^2 psid at mdot 0, 0.05, ..., 0.3 lbm/sec (Interpolated X-Y Data in its curve window;
-    ' the window warns, as for a fit, that the curve does not close off the first quadrant): the
-    ' data set was never given to the compressor (no rise, no flow), and its interpolated rise, in
-    ' single precision, moved in steps of 1.9E-5 lbm/s of flow (the run did not converge). Hand, as
-    ' there, on the straight line between the points: 0.029071 lbm/s, J2 14.4673 -> 24.4659 psia.
+    ' 10 - mdot^2 psid at mdot 0, 0.05, ..., 0.3 lbm/sec (Interpolated X-Y Data in its curve window,
+    ' which warned, as for a fit of no constants, that the curve did not close off the first
+    ' quadrant): the data set was never given to the compressor (no rise, no flow), and its
+    ' interpolated rise, in single precision, moved in steps of 1.9E-5 lbm/s of flow (the run did
+    ' not converge). Hand, as there, on the straight line between the points: 0.029071 lbm/s,
+    ' J2 14.4673 -> 24.4659 psia.
     <Fact>
     Public Sub CompressorOnRawDataPointsSolves()
         Dim j As Integer = BuildJunctionModel(JunctionTypeEnum.PUMP, 1)
@@ -1007,6 +1008,7 @@ Public Class SolverTests
             End Sub)
         FORMWorkspace.WorkspaceJctIndex = j
         OpenSpecWindow()
+        Assert.Empty(Dialogs.Messages)
 
         FORMMDI.MNU_AnalysisRun()
 
