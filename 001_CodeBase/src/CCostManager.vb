@@ -137,12 +137,13 @@ Friend Class CCostManager
 
     ''' <summary>
     ''' Adds an item to a group. The cost type and cost per come from the item's ID ("10", type,
-    ''' cost per, "01"). Returns 0, or -1 when the group already has an item of this ID and name.
+    ''' cost per, "01"). Returns 0, or -1 when the group already has an item of this ID and name
+    ''' from the same file.
     ''' </summary>
     Private Function AddItemToGroup(ByVal GroupIndex As Integer, ByVal NewItem As CCostItem) As Integer
         Dim Group As CCostGroup = mvarCostGroup(GroupIndex - 1)
         For i As Integer = 1 To Group.NumberOfCostItems
-            If Group.CostItem(i).CostID = NewItem.CostID AndAlso Trim(Group.CostItem(i).Name) = Trim(NewItem.Name) Then Return -1
+            If Group.CostItem(i).CostID = NewItem.CostID AndAlso Trim(Group.CostItem(i).Name) = Trim(NewItem.Name) AndAlso Group.CostItem(i).CostFileName = NewItem.CostFileName Then Return -1
         Next i
         NewItem.GroupIndex = GroupIndex
         NewItem.RefersToType = Group.RefersToType
@@ -162,6 +163,7 @@ Friend Class CCostManager
                                  ByVal CostValue As Single, ByVal SizeScaleTable As String, ByVal TimeScaleTable As String) As CCostItem
         Dim Item As New CCostItem
         Item.CostFileName = FileName
+        Item.CostDBDesc = GetCostDBDesc(FileName)
         Item.Name = Trim(Name)
         Item.CostID = CostID
         Item.MaterialName = NoneIfEmpty(MaterialName)

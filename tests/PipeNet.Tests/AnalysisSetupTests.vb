@@ -159,6 +159,65 @@ Public Class AnalysisSetupTests
         Assert.Equal("Total of All Model Costs = 450  U.S. Dollars", FORMOutput.LST_GeneralOutput.Items.Cast(Of Object).Last().ToString())
     End Sub
 
+    ' Two connected cost databases price J1 (component "Supply"): "Cost A" at 100 dollars an item,
+    ' "Cost B" at 250. In the Cost Application Manager J1's Cost Databases rows are clicked to
+    ' Select Databases with Cost B alone; with the material cost calculated the report totals 250.
+    <Fact>
+    Public Sub JunctionCostFromTheSecondOfTwoDatabasesChosenInTheManager()
+        BuildTwoPressureModel()
+        Dim J As Integer = JctIndexFromTag(1)
+        SelectObjectGraphics(J)
+        Dialogs.Answer(Of DataAddForm)(Sub(f)
+                                           f.TXT_Name.Text = "Supply"
+                                           f.BTN_OK.PerformClick()
+                                       End Sub)
+        FORMMDI.MNU_DatabaseAdd()
+        Dim Files As New List(Of String)
+        For Each Db As String() In {New String() {"Cost A", "100"}, New String() {"Cost B", "250"}}
+            Files.Add(TempFile(Db(0) & ".dat"))
+            IO.File.WriteAllLines(Files.Last(), {Db(0), "", "[GENERAL]", "DatabaseType=2", "MonetaryUnits=U.S. Dollars",
+                "[COMPONENT COST DATA]", "COSTGROUP=1,4," & JunctionTypeText(4) & ChrW(21) & "Supply",
+                "COSTITEM=10010110,0," & Db(1) & ",-9999,-9999,0,1,Supply,None,None,None,None,None,None,None,None"})
+        Next
+        Dim Cost As CDatabaseObject.dbcategoryEnum = CDatabaseObject.dbcategoryEnum.dbcategoryCost
+        Dim Local As String = COMPDATA.DatabaseObj(2).FileName, LocalDesc As String = COMPDATA.DatabaseObj(2).Description
+        AddFilesToDatabaseLib(2, {"", Files(0), Files(1)}, {"", "Cost A", "Cost B"}, {Cost, Cost, Cost}, {"", Local, Local}, {"", LocalDesc, LocalDesc})
+        FORMMDI.MNU_Analysis_CostCalc(optlevelEnum.optlevelCostReportOnly)
+        Dialogs.Answer(Of DatabaseManagerForm)(
+            Sub(frm)
+                For Each CostFile As String In Files
+                    Dim Node As TreeNode = frm.TVW_AvailableDB.Nodes.Find(CostFile, True)(0)
+                    frm.TVW_AvailableDB.SelectedNode = Node
+                    GetType(TreeView).GetMethod("OnNodeMouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm.TVW_AvailableDB, {New TreeNodeMouseClickEventArgs(Node, MouseButtons.Left, 1, 0, 0)})
+                    frm.BTN_AddConnection.PerformClick()
+                Next
+                frm.BTN_Close.PerformClick()
+            End Sub)
+        FORMMDI.MNU_DatabaseManager()
+        Dialogs.Answer(Of OptimizationControlForm)(Sub(frm)
+                                                       frm.OPT_Optimize_CalculateCosts.Checked = True
+                                                       frm.LST_Objectives.SetItemChecked(0, True) ' Material
+                                                       frm.BTN_OK.PerformClick()
+                                                   End Sub)
+        FORMMDI.MNU_AnalysisOptimization()
+        JctObj(J).JPresKnown.OptimizeFlag = optlevelEnum.optlevelCostReportOnly
+        Dialogs.Answer(Of CostApplyMgrForm)(
+            Sub(frm)
+                Dim Grid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic = frm.GRD_CostApply
+                ' J1's rows (row IDs "JT4-index-..."): "Select Databases Selection", then Cost B's box.
+                For Each Label As String In {"Select Databases Selection", "Cost B"}
+                    Grid.Row = Enumerable.Range(1, Grid.Rows - 1).First(Function(r) CStr(Grid.RowData(r)).StartsWith("JT4-" & J & "-") AndAlso Grid.TextMatrix(r, 1) = Label)
+                    Grid.Col = 1
+                    GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Grid, {EventArgs.Empty})
+                Next
+                frm.BTN_OK.PerformClick()
+            End Sub)
+        FORMMDI.MNU_ViewCostAppManager()
+        FORMMDI.MNU_AnalysisRun()
+        Assert.Empty(Dialogs.Messages)
+        Assert.Equal("Total of All Model Costs = 250  U.S. Dollars", FORMOutput.LST_GeneralOutput.Items.Cast(Of Object).Last().ToString())
+    End Sub
+
     ' Air at 68 deg. F from J1 through pipe 1 (800 ft), a branch J2 and pipe 2 (384 ft) into J3,
     ' both pipes 0.05 ft across. Goal seek with the pressures of J1 and J3 as variables: pipe 1
     ' carries 5E-4 lbm/sec and pipe 2's inlet static pressure is 14.9 psia. The laminar isothermal
