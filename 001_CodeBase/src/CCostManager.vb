@@ -152,7 +152,11 @@ Friend Class CCostManager
         NewItem.CostType = GetObjectiveCostTypeFromID(NewItem.CostID)
         NewItem.CostPer = GetCostPerFromID(NewItem.CostID)
         If Len(NewItem.CostFileName) = 0 Then NewItem.CostFileName = Group.CostFileName
-        If Len(NewItem.CostDBDesc) = 0 Then NewItem.CostDBDesc = Group.CostDBDesc
+        ' An item still without a description ("None") takes its file's: the group's, read once for
+        ' it, unless the item comes from another database pricing the same object.
+        If Len(NewItem.CostDBDesc) = 0 Or NewItem.CostDBDesc = "None" Then
+            NewItem.CostDBDesc = If(NewItem.CostFileName = Group.CostFileName, Group.CostDBDesc, GetCostDBDesc(NewItem.CostFileName))
+        End If
         NewItem.CostDBIndex = GetCostDBIndex(NewItem.CostDBDesc)
         Group.AddCostItem(NewItem)
         Return 0
@@ -163,7 +167,6 @@ Friend Class CCostManager
                                  ByVal CostValue As Single, ByVal SizeScaleTable As String, ByVal TimeScaleTable As String) As CCostItem
         Dim Item As New CCostItem
         Item.CostFileName = FileName
-        Item.CostDBDesc = GetCostDBDesc(FileName)
         Item.Name = Trim(Name)
         Item.CostID = CostID
         Item.MaterialName = NoneIfEmpty(MaterialName)
