@@ -204,17 +204,17 @@ Partial Friend Class PressureJctForm
     End Property
     Public ReadOnly Property cOPT_SpecialCondition_None() As System.Windows.Forms.RadioButton Implements iCommonJunctionForm.cOPT_SpecialCondition_None
         Get
-            Return Nothing
+            Return New System.Windows.Forms.RadioButton
         End Get
     End Property
     Public ReadOnly Property cOPT_SpecialCondition_Alt1() As System.Windows.Forms.RadioButton Implements iCommonJunctionForm.cOPT_SpecialCondition_Alt1
         Get
-            Return Nothing
+            Return New System.Windows.Forms.RadioButton
         End Get
     End Property
     Public ReadOnly Property cOPT_SpecialCondition_Alt2() As System.Windows.Forms.RadioButton Implements iCommonJunctionForm.cOPT_SpecialCondition_Alt2
         Get
-            Return Nothing
+            Return New System.Windows.Forms.RadioButton
         End Get
     End Property
     Public ReadOnly Property cCMB_BaseAreaType() As AFTComboBox Implements iCommonJunctionForm.cCMB_BaseAreaType

@@ -416,4 +416,28 @@ Public Class JunctionFormsTests
         Assert.Equal({True, False, True}, States)
     End Sub
 
+    ' J1 holds a note, icon 2 and size 25 %: the assigned pressure window shows them, and its OK
+    ' with nothing changed keeps them.
+    <Fact>
+    Public Sub PressureJunctionWindowKeepsTheNoteIconAndIconSize()
+        BuildTwoPressureModel()
+        Dim J As Integer = JctIndexFromTag(1)
+        With JctObj(J)
+            .Notes = "J1 note kept"
+            .IconIndex = 2
+            .ImageSize = 25
+        End With
+        Dim Shown As String = Nothing
+        Dialogs.Answer(Of PressureJctForm)(Sub(f)
+                                               Shown = f.TXT_Notes.Text & " " & CStr(f.IMG_Icon.Tag) & " " & f.CMB_IconSize.Text
+                                               f.BTN_OK.PerformClick()
+                                           End Sub)
+        OpenJunctionWindow(J)
+        Assert.Empty(Dialogs.Messages)
+        Assert.Equal("J1 note kept 2 25%", Shown)
+        Assert.Equal("J1 note kept", JctObj(J).Notes)
+        Assert.Equal(2, JctObj(J).IconIndex)
+        Assert.Equal(25, JctObj(J).ImageSize)
+    End Sub
+
 End Class
