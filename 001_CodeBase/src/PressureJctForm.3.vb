@@ -540,6 +540,21 @@ Partial Friend Class PressureJctForm
                 If eventArgs.Modifiers = System.Windows.Forms.Keys.Control And eventArgs.KeyCode = System.Windows.Forms.Keys.K Then
                     Exit Sub
                 End If
+                If KeyCode = System.Windows.Forms.Keys.F5 And MaxJctIndex > 1 And FormUsage <> specwinUsageEnum.specwinUsageNormalNoJump Then
+                    Select Case eventArgs.Modifiers
+                        Case System.Windows.Forms.Keys.Control
+                            JumpToJctIndex = FindNextJct(-CurrentJctIndex, False)
+                        Case System.Windows.Forms.Keys.Shift
+                            JumpToJctIndex = FindNextJct(CurrentJctIndex, True)
+                        Case System.Windows.Forms.Keys.Shift Or System.Windows.Forms.Keys.Control
+                            JumpToJctIndex = FindNextJct(-CurrentJctIndex, True)
+                        Case Else
+                            JumpToJctIndex = FindNextJct(CurrentJctIndex, False)
+                    End Select
+                    Call BTN_Jump_Click(BTN_Jump, New System.EventArgs())
+                ElseIf KeyCode = System.Windows.Forms.Keys.F1 Then
+                    Call BTN_Help_Click(BTN_Help, New System.EventArgs())
+                End If
 
         End Select
 

@@ -440,4 +440,19 @@ Public Class JunctionFormsTests
         Assert.Equal(25, JctObj(J).ImageSize)
     End Sub
 
+    ' F5 in the assigned pressure window of J1 moves the window to the next junction, J2.
+    <Fact>
+    Public Sub F5InThePressureJunctionWindowOpensTheNextJunction()
+        BuildTwoPressureModel()
+        Dim Shown As String = Nothing
+        Dialogs.Answer(Of PressureJctForm)(Sub(f)
+                                               GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, New Object() {New KeyEventArgs(Keys.F5)})
+                                               Shown = f.TXT_JctNumber.Text
+                                               f.BTN_Cancel.PerformClick()
+                                           End Sub)
+        OpenJunctionWindow(JctIndexFromTag(1))
+        Assert.Empty(Dialogs.Messages)
+        Assert.Equal("2", Shown)
+    End Sub
+
 End Class
