@@ -468,6 +468,8 @@ Partial Friend Class TeeWyeForm
 
     Private Sub BTN_ChangeIcon_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_ChangeIcon.Click
         ChangeJctIcon(IMG_Icon, FormJctObj)
+        ' A synchronised arrangement follows the new icon rotation.
+        If CHK_SyncArrangement.CheckState = System.Windows.Forms.CheckState.Checked Then CHK_SyncArrangement_CheckStateChanged(CHK_SyncArrangement, New System.EventArgs())
     End Sub
 
     Private Sub BTN_Left_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Left.Click

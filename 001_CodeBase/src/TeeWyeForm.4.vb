@@ -86,6 +86,7 @@ Partial Friend Class TeeWyeForm
 			' shown and the sync box is checked.
 			If .Rotation < 0 Then
 				Rotation = FormJctObj.IconRotation
+				If Rotation < 0 Then Rotation = ToolboxData(FormJctObj.JctType).UserDefaultRotation
 				CHK_SyncArrangement.CheckState = System.Windows.Forms.CheckState.Checked
 			Else
 				Rotation = .Rotation

@@ -160,6 +160,8 @@ Partial Friend Class TeeWyeForm
 	Private Sub CHK_SyncArrangement_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CHK_SyncArrangement.CheckStateChanged
 		If CHK_SyncArrangement.CheckState = System.Windows.Forms.CheckState.Checked Then
 			Rotation = FormJctObj.IconRotation
+			' A negative icon rotation is the toolbox default for the tee.
+			If Rotation < 0 Then Rotation = ToolboxData(FormJctObj.JctType).UserDefaultRotation
 			ChangeGraphics()
 		End If
 	End Sub

@@ -455,4 +455,34 @@ Public Class JunctionFormsTests
         Assert.Equal("2", Shown)
     End Sub
 
+    ' A tee with the default icon (at 0 degrees): Sync Arrangement shows the 0 degree arrangement,
+    ' and Change Icon turning the icon a quarter shows the 90 degree one.
+    <Fact>
+    Public Sub TeeSyncArrangementFollowsTheIcon()
+        BuildTwoPressureModel()
+        Dim J As Integer = AddJunctionBetween(JunctionTypeEnum.TEE_AND_WYE)
+        Dim Api As New AFTAPI.AFTAPIService
+        Assert.Equal("", Api.AFTAPIAddJctByCoords(JunctionTypeEnum.PRESSURE_KNOWN, 4, 250, 500))
+        Assert.Equal("", Api.AFTAPIAddPipe(4, 3, 4))
+        AutoConnectAll(False)
+        Dim Shown As New List(Of Boolean)
+        Dialogs.Answer(Of TeeWyeForm)(Sub(f)
+                                          f.OPT_Type_Sharp.Checked = True
+                                          f.CHK_SyncArrangement.CheckState = CheckState.Checked
+                                          Shown.Add(f.IMG_Tee_Sharp_0.Visible)
+                                          f.TAB_Specs.SelectedTab = f.TAB_Optional
+                                          f.BTN_ChangeIcon.PerformClick()
+                                          f.TAB_Specs.SelectedTab = f.TAB_TeeWyeModel
+                                          Shown.Add(f.IMG_Tee_Sharp_90.Visible)
+                                          f.BTN_Cancel.PerformClick()
+                                      End Sub)
+        Dialogs.Answer(Of IconForm)(Sub(f)
+                                        f.tbRotate.PerformClick()
+                                        f.Button1.PerformClick()
+                                    End Sub)
+        OpenJunctionWindow(J)
+        Assert.Empty(Dialogs.Messages)
+        Assert.Equal({True, True}, Shown)
+    End Sub
+
 End Class
