@@ -49,7 +49,7 @@ Partial Friend Class OrificeForm
                         TXT_UserBaseArea.Text = TXT_FlowArea.Text
                         ' The units are copied with the number so the copied value keeps its
                         ' meaning.
-                        CMB_UserBaseAreaUnits.SelectedItem = CMB_FlowAreaUnits.SelectedItem
+                        Change_ComboBox_ListIndex(CMB_UserBaseAreaUnits, CMB_FlowAreaUnits.Text, False, False, False)
                     End If
                     'End of enhancement 5494
                     

@@ -485,4 +485,36 @@ Public Class JunctionFormsTests
         Assert.Equal({True, True}, Shown)
     End Sub
 
+    ' A sharp orifice of 0.002 ft2 between pipes of 0.1 ft ID: the base area type set to the user
+    ' area (taking the orifice's 0.002 ft2) and back to the upstream pipe area shows no message,
+    ' and K on the pipe area is again 29.3075 by hand (area ratio 0.254648,
+    ' ((1 - 0.254648) + 0.707 (1 - 0.254648)^0.375)^2 / 0.254648^2); the window takes the ratio
+    ' it shows to five places, 0.25465, and gives 29.3069.
+    <Fact>
+    Public Sub OrificeBaseAreaSwitchedToTheUserAreaAndBack()
+        BuildTwoPressureModel()
+        Dim J As Integer = AddJunctionBetween(JunctionTypeEnum.ORIFICE)
+        For Each Tag As Integer In {2, 3}
+            PipeObj(PipeIndexFromTag(Tag)).IDUnits = "feet"
+            PipeObj(PipeIndexFromTag(Tag)).ID = 0.1
+        Next
+        With JctObj(J).JOrifice
+            .FlowAreaType = 0
+            .FlowArea = 0.002
+            .FlowAreaUnits = "feet2"
+        End With
+        Dim K As String = Nothing
+        Dialogs.Answer(Of OrificeForm)(Sub(f)
+                                           f.OPT_OrificeType_Sharp.Checked = True
+                                           f.OPT_Loss_KConstant.Checked = True
+                                           f.CMB_BaseAreaType.SelectedIndex = f.CMB_BaseAreaType.FindStringExact("User Specified Area")
+                                           f.CMB_BaseAreaType.SelectedIndex = f.CMB_BaseAreaType.FindStringExact("Upstream Pipe Area")
+                                           K = f.TXT_Loss.Text
+                                           f.BTN_Cancel.PerformClick()
+                                       End Sub)
+        OpenJunctionWindow(J)
+        Assert.Empty(Dialogs.Messages)
+        Assert.Equal(29.3075, CDbl(K), 2)
+    End Sub
+
 End Class
