@@ -416,4 +416,105 @@ Public Class JunctionFormsTests
         Assert.Equal({True, False, True}, States)
     End Sub
 
+    ' J1 holds a note, icon 2 and size 25 %: the assigned pressure window shows them, and its OK
+    ' with nothing changed keeps them.
+    <Fact>
+    Public Sub PressureJunctionWindowKeepsTheNoteIconAndIconSize()
+        BuildTwoPressureModel()
+        Dim J As Integer = JctIndexFromTag(1)
+        With JctObj(J)
+            .Notes = "J1 note kept"
+            .IconIndex = 2
+            .ImageSize = 25
+        End With
+        Dim Shown As String = Nothing
+        Dialogs.Answer(Of PressureJctForm)(Sub(f)
+                                               Shown = f.TXT_Notes.Text & " " & CStr(f.IMG_Icon.Tag) & " " & f.CMB_IconSize.Text
+                                               f.BTN_OK.PerformClick()
+                                           End Sub)
+        OpenJunctionWindow(J)
+        Assert.Empty(Dialogs.Messages)
+        Assert.Equal("J1 note kept 2 25%", Shown)
+        Assert.Equal("J1 note kept", JctObj(J).Notes)
+        Assert.Equal(2, JctObj(J).IconIndex)
+        Assert.Equal(25, JctObj(J).ImageSize)
+    End Sub
+
+    ' F5 in the assigned pressure window of J1 moves the window to the next junction, J2.
+    <Fact>
+    Public Sub F5InThePressureJunctionWindowOpensTheNextJunction()
+        BuildTwoPressureModel()
+        Dim Shown As String = Nothing
+        Dialogs.Answer(Of PressureJctForm)(Sub(f)
+                                               GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, New Object() {New KeyEventArgs(Keys.F5)})
+                                               Shown = f.TXT_JctNumber.Text
+                                               f.BTN_Cancel.PerformClick()
+                                           End Sub)
+        OpenJunctionWindow(JctIndexFromTag(1))
+        Assert.Empty(Dialogs.Messages)
+        Assert.Equal("2", Shown)
+    End Sub
+
+    ' A tee with the default icon (at 0 degrees): Sync Arrangement shows the 0 degree arrangement,
+    ' and Change Icon turning the icon a quarter shows the 90 degree one.
+    <Fact>
+    Public Sub TeeSyncArrangementFollowsTheIcon()
+        BuildTwoPressureModel()
+        Dim J As Integer = AddJunctionBetween(JunctionTypeEnum.TEE_AND_WYE)
+        Dim Api As New AFTAPI.AFTAPIService
+        Assert.Equal("", Api.AFTAPIAddJctByCoords(JunctionTypeEnum.PRESSURE_KNOWN, 4, 250, 500))
+        Assert.Equal("", Api.AFTAPIAddPipe(4, 3, 4))
+        AutoConnectAll(False)
+        Dim Shown As New List(Of Boolean)
+        Dialogs.Answer(Of TeeWyeForm)(Sub(f)
+                                          f.OPT_Type_Sharp.Checked = True
+                                          f.CHK_SyncArrangement.CheckState = CheckState.Checked
+                                          Shown.Add(f.IMG_Tee_Sharp_0.Visible)
+                                          f.TAB_Specs.SelectedTab = f.TAB_Optional
+                                          f.BTN_ChangeIcon.PerformClick()
+                                          f.TAB_Specs.SelectedTab = f.TAB_TeeWyeModel
+                                          Shown.Add(f.IMG_Tee_Sharp_90.Visible)
+                                          f.BTN_Cancel.PerformClick()
+                                      End Sub)
+        Dialogs.Answer(Of IconForm)(Sub(f)
+                                        f.tbRotate.PerformClick()
+                                        f.Button1.PerformClick()
+                                    End Sub)
+        OpenJunctionWindow(J)
+        Assert.Empty(Dialogs.Messages)
+        Assert.Equal({True, True}, Shown)
+    End Sub
+
+    ' A sharp orifice of 0.002 ft2 between pipes of 0.1 ft ID: the base area type set to the user
+    ' area (taking the orifice's 0.002 ft2) and back to the upstream pipe area shows no message,
+    ' and K on the pipe area is again 29.3075 by hand (area ratio 0.254648,
+    ' ((1 - 0.254648) + 0.707 (1 - 0.254648)^0.375)^2 / 0.254648^2); the window takes the ratio
+    ' it shows to five places, 0.25465, and gives 29.3069.
+    <Fact>
+    Public Sub OrificeBaseAreaSwitchedToTheUserAreaAndBack()
+        BuildTwoPressureModel()
+        Dim J As Integer = AddJunctionBetween(JunctionTypeEnum.ORIFICE)
+        For Each Tag As Integer In {2, 3}
+            PipeObj(PipeIndexFromTag(Tag)).IDUnits = "feet"
+            PipeObj(PipeIndexFromTag(Tag)).ID = 0.1
+        Next
+        With JctObj(J).JOrifice
+            .FlowAreaType = 0
+            .FlowArea = 0.002
+            .FlowAreaUnits = "feet2"
+        End With
+        Dim K As String = Nothing
+        Dialogs.Answer(Of OrificeForm)(Sub(f)
+                                           f.OPT_OrificeType_Sharp.Checked = True
+                                           f.OPT_Loss_KConstant.Checked = True
+                                           f.CMB_BaseAreaType.SelectedIndex = f.CMB_BaseAreaType.FindStringExact("User Specified Area")
+                                           f.CMB_BaseAreaType.SelectedIndex = f.CMB_BaseAreaType.FindStringExact("Upstream Pipe Area")
+                                           K = f.TXT_Loss.Text
+                                           f.BTN_Cancel.PerformClick()
+                                       End Sub)
+        OpenJunctionWindow(J)
+        Assert.Empty(Dialogs.Messages)
+        Assert.Equal(29.3075, CDbl(K), 2)
+    End Sub
+
 End Class
