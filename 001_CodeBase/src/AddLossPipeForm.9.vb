@@ -764,10 +764,12 @@ Partial Friend Class AddLossPipeForm
     ''' <summary>
     ''' Shows in LBL_LossK_AreaChanges the K of the area change the form describes: the change
     ''' type (FRA_AreaChangeTypes), the area ratio and, for a conical change, its angle (an abrupt
-    ''' change passes angle 0).
+    ''' change passes angle 0). The contraction to pipe area and expansion to larger area are on
+    ''' the pipe's velocity, as the pipe takes them: divided by the area ratio squared.
     ''' </summary>
     Private Sub CurrentAC_K()
         Dim Angle As Integer
+        Dim K As Single
 
         If OPT_Shape_Abrupt.Checked Then
             Angle = 0
@@ -775,7 +777,9 @@ Partial Friend Class AddLossPipeForm
             Angle = CInt(Val(CMB_AreaChangeAngle.Text))
         End If
 
-        LBL_LossK_AreaChanges.Text = ToSTR(Calc_PipeAreaChange_K(GetOption(FRA_AreaChangeTypes, -1), Angle, CSng(Val(CMB_AreaChangeAreaRatio.Text))))
+        K = Calc_PipeAreaChange_K(GetOption(FRA_AreaChangeTypes, -1), Angle, CSng(Val(CMB_AreaChangeAreaRatio.Text)))
+        If GetOption(FRA_AreaChangeTypes, -1) >= 3 Then K = K / CSng(Val(CMB_AreaChangeAreaRatio.Text)) ^ 2
+        LBL_LossK_AreaChanges.Text = ToSTR(K)
 
     End Sub
 

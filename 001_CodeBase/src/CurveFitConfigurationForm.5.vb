@@ -515,11 +515,11 @@ Partial Friend Class CurveFitConfigurationForm
 	''' grid (row 1 of the pressure grid titles the first density or enthalpy column).
 	''' </summary>
 	Private Sub GRD_PressDensity_AfterEdit(ByVal eventSender As System.Object, ByVal eventArgs As C1.Win.C1FlexGrid.RowColEventArgs) Handles GRD_PressDensity.AfterEdit
-		GRD_Data.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpText, 1, FirstDensityCol + eventArgs.Row - 1) = GetColDataTypeStringForCol(FirstDensityCol + eventArgs.Row - 1, False)
+		GRD_Data.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpText, 0, FirstDensityCol + eventArgs.Row - 1) = GetColDataTypeStringForCol(FirstDensityCol + eventArgs.Row - 1, True)
 	End Sub
 	
 	Private Sub GRD_PressEnthalpy_AfterEdit(ByVal eventSender As System.Object, ByVal eventArgs As C1.Win.C1FlexGrid.RowColEventArgs) Handles GRD_PressEnthalpy.AfterEdit
-		GRD_Data.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpText, 1, FirstEnthalpyCol + eventArgs.Row - 1) = GetColDataTypeStringForCol(FirstEnthalpyCol + eventArgs.Row - 1, False)
+		GRD_Data.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpText, 0, FirstEnthalpyCol + eventArgs.Row - 1) = GetColDataTypeStringForCol(FirstEnthalpyCol + eventArgs.Row - 1, True)
 	End Sub
 	
 	Private Sub LST_CurveFitType_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles LST_CurveFitType.SelectedIndexChanged

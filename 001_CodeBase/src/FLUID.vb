@@ -5,9 +5,10 @@ Imports Microsoft.VisualBasic.Interaction
 
 Module FLUID
 
-    ' How a fluid property is given against temperature, as GlobalMod.curvefittypeEnums.
+    ' How a fluid property is given against temperature, as GlobalMod.curvefittypeEnums; the user's
+    ' General Equation, which the program no longer supports, is none of its fit types.
     Public Enum curveFitTypeEnum
-        curvefitUser = curvefittypeEnums.curvefittypeConstant
+        curvefitUser = curvefittypeEnums.curvefittypeLast
         curvefitPolynomial = curvefittypeEnums.curvefittypePolynomial
         curvefitDataset = curvefittypeEnums.curvefittypeXYInterpolation
         curvefitViscosityFunction = curvefittypeEnums.curvefittypeViscosityFunc

@@ -637,8 +637,8 @@ Module SolveMod
                     If FluidSource = FluidSourceEnum.Database Then
                         With FluidData
                             Dim TFluid As Double = ConvertTemperature(CSng(T), "deg. R", .TemperatureUnits)
-                            If .NumCurveFitConsts(fluidPropertyTypeEnum.fluidPropertyViscosity) > 0 Then Res(2) = .GetViscosityValue(TFluid) * Convert_To_lbm_p_sec_ft(.ViscosityUnits)
-                            If .NumCurveFitConsts(fluidPropertyTypeEnum.fluidPropertySpecificHeat) > 0 Then Res(3) = .GetSpecificHeatValue(TFluid) * Convert_To_Btu_p_lbm_R(.SpecificHeatUnits)
+                            If .NumCurveFitConsts(fluidPropertyTypeEnum.fluidPropertyViscosity) > 0 Or .ViscosityCurveFitType = curvefittypeEnums.curvefittypeXYInterpolation Then Res(2) = .GetViscosityValue(TFluid) * Convert_To_lbm_p_sec_ft(.ViscosityUnits)
+                            If .NumCurveFitConsts(fluidPropertyTypeEnum.fluidPropertySpecificHeat) > 0 Or .SpecificHeatCurveFitType = curvefittypeEnums.curvefittypeXYInterpolation Then Res(3) = .GetSpecificHeatValue(TFluid) * Convert_To_Btu_p_lbm_R(.SpecificHeatUnits)
                         End With
                     End If
                     If Res(2) <= 0 Then

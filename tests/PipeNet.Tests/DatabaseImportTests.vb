@@ -37,6 +37,26 @@ Public Class DatabaseImportTests
         Assert.Contains("Test Steel,1 inch,STD,1.049,inches", IO.File.ReadAllText(UserData_FileName))
     End Sub
 
+    ' Database, Pipe Material: Stainless Steel - ANSI selected, Expand Entire Branch opens it and
+    ' each of its three sizes, so that its six types show.
+    <Fact>
+    Public Sub ExpandEntireBranchOpensTheSelectedMaterial()
+        Dim Opened As New List(Of Boolean)
+        Dialogs.Answer(Of MaterialEditForm)(
+            Sub(frm)
+                Dim Material As TreeNode = FindTreeNodeByText(frm.TVW_Materials, "Stainless Steel - ANSI")
+                frm.TVW_Materials.SelectedNode = Material
+                frm.BTN_ExpandNode.PerformClick()
+                Opened.Add(Material.IsExpanded)
+                For Each Size As TreeNode In Material.Nodes
+                    Opened.Add(Size.IsExpanded)
+                Next
+                frm.BTN_Cancel.PerformClick()
+            End Sub)
+        FORMMDI.MNU_DatabaseMaterial()
+        Assert.Equal({True, True, True, True}, Opened)
+    End Sub
+
     ' Database, Component, Edit Data: junction 1 saved as "Supply" at 18.3 psia, edited to 19.6,
     ' asks to update the database (Yes) and the scenario's junctions (No); a new junction picking
     ' "Supply" then gets 19.6 psia.

@@ -1,4 +1,5 @@
-' The working fluid the solver takes from the system properties, and the steam tables behind it.
+' The working fluid the solver takes from the system properties, the steam tables behind it, and
+' the fluid database's fluids as the Database menu's fluid editor makes them.
 Public Class FluidTests
     Implements IDisposable
 
@@ -129,6 +130,121 @@ Public Class FluidTests
 
         Assert.True(SolverConverged, SolverMessage)
         Assert.InRange(PipeResults(1).Mdot, 0.1588 * 0.997, 0.1588 * 1.003)
+    End Sub
+
+    ' Database, Fluid, Add New Fluid: a gas of molecular weight 44.01 with viscosity 0.025, 0.030
+    ' and 0.035 centipoise and cp 0.19, 0.215 and 0.24 Btu/lbm-R at 0, 200 and 400 deg. F, given
+    ' by the fit type FitType, OK'd; AfterAdd (the fluid list window, the new fluid selected) follows.
+    Private Shared Sub AddFluid(ByVal FitType As curvefittypeEnums, Optional ByVal AfterAdd As Action(Of FluidEditListForm) = Nothing)
+        Dialogs.Answer(Of FluidEditListForm)(Sub(f)
+                                                 f.BTN_AddFluid.PerformClick()
+                                                 If AfterAdd IsNot Nothing Then AfterAdd(f)
+                                                 f.BTN_Close.PerformClick()
+                                             End Sub)
+        Dialogs.Answer(Of CurveFitConfigurationForm)(
+            Sub(f)
+                f.TXT_Name.Text = "Gas 44.01"
+                f.TXT_MinTemp.Text = "0"
+                f.TXT_MaxTemp.Text = "400"
+                f.GRD_Data.StartEditing(2, 3)
+                Dim Units As ComboBox = CType(f.GRD_Data.Editor, ComboBox)
+                Units.SelectedIndex = Units.FindStringExact("centipoise")
+                Units.DroppedDown = False
+                For Each Row As String() In {New String() {"3", "0", "0.025", "0.19"}, New String() {"4", "200", "0.030", "0.215"}, New String() {"5", "400", "0.035", "0.24"}}
+                    For Col As Integer = 1 To 3
+                        f.GRD_Data.StartEditing(CInt(Row(0)), If(Col = 1, 1, Col + 1))
+                        f.GRD_Data.EditText = Row(Col)
+                        f.GRD_Data.FinishEditing(True)
+                    Next
+                Next
+                f.LST_CurveFitType.SelectedIndex = f.LST_CurveFitType.AFTListGetIndex(FitType)
+                f.BTN_PerformCurveFit.PerformClick()
+                f.TAB_Data.SelectedTab = f.TAB_EnthalpyData
+                f.GRD_FluidConstants.StartEditing(1, 1)
+                f.GRD_FluidConstants.EditText = "44.01"
+                f.GRD_FluidConstants.FinishEditing(True)
+                f.TXT_RefTemp.Text = "77"
+                f.TXT_RefEnthalpy.Text = "0"
+                f.BTN_OK.PerformClick()
+                If f.Visible Then f.BTN_Cancel.PerformClick()
+            End Sub)
+    End Sub
+
+    ' The gas of AddFluid by Interpolated X-Y Data, picked in System Properties, from 30 to 14.7
+    ' psia at 100 deg. F through 80 ft of 0.08 ft smooth pipe. Hand (isothermal ideal gas): R =
+    ' 35.114 ft-lbf/lbm-R, mu = 0.0275 centipoise = 1.8479E-5 lbm/ft-s, Re 156130, f 0.016423:
+    ' mdot = 0.181284 lbm/s (with air's viscosity, 1.2748E-5 lbm/ft-s, 0.188081). Its cp, 0.2025
+    ' Btu/lbm-R at 100 deg. F, does not enter the isothermal flow.
+    <Fact>
+    Public Sub FluidOfInterpolatedDataRunsWithItsOwnViscosity()
+        BuildTwoPressureModel(30, 100, 80, 0.08)
+        AddFluid(curvefittypeEnums.curvefittypeXYInterpolation)
+        FORMMDI.MNU_DatabaseFluid()
+        Assert.Empty(Dialogs.Messages)
+        Dialogs.Answer(Of SystemPropertiesForm_Arrow)(
+            Sub(frm)
+                frm.OPT_Database_RENVEVIAStandard.Checked = True
+                For Each Item As ListViewItem In frm.LVW_AvailableFluids.Items
+                    Item.Selected = (Item.Text = "Gas 44.01")
+                Next
+                frm.BTN_Add.PerformClick()
+                frm.BTN_OK.PerformClick()
+            End Sub)
+        Dialogs.AnswerMessage(DialogResult.Yes)
+        Dialogs.AnswerMessage(DialogResult.Yes)
+        FORMMDI.MNU_AnalysisFluid()
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(PipeResults(1).Mdot, 0.181284 * 0.9995, 0.181284 * 1.0005)
+    End Sub
+
+    ' The gas of AddFluid by polynomials, then Change Fluid Data: molecular weight 28, OK. The fluid
+    ' has no General Equation data, so it is changed with no warning.
+    <Fact>
+    Public Sub ChangeFluidDataOfAPolynomialFluidGivesNoWarning()
+        Dim Stored As Single
+        AddFluid(curvefittypeEnums.curvefittypePolynomial, Sub(f)
+                                                                f.BTN_ChangeFluidConstants.PerformClick()
+                                                                Stored = f.CurrentFluidObj.MolecularWeight
+                                                            End Sub)
+        Dialogs.Answer(Of CurveFitConfigurationForm)(
+            Sub(f)
+                f.TAB_Data.SelectedTab = f.TAB_EnthalpyData
+                f.GRD_FluidConstants.StartEditing(1, 1)
+                f.GRD_FluidConstants.EditText = "28"
+                f.GRD_FluidConstants.FinishEditing(True)
+                f.BTN_OK.PerformClick()
+                If f.Visible Then f.BTN_Cancel.PerformClick()
+            End Sub)
+        FORMMDI.MNU_DatabaseFluid()
+        Assert.Empty(Dialogs.Messages)
+        Assert.Equal(28.0!, Stored)
+    End Sub
+
+    ' Database, Fluid, Add New Fluid: density at 20 psia and enthalpy at 15 psia typed in the
+    ' pressure grids of the Enthalpy Data tab title their first data columns (8 and 18).
+    <Fact>
+    Public Sub TablePressuresTitleTheirDataColumns()
+        Dim Titles As String() = Nothing
+        Dialogs.Answer(Of FluidEditListForm)(Sub(f)
+                                                 f.BTN_AddFluid.PerformClick()
+                                                 f.BTN_Close.PerformClick()
+                                             End Sub)
+        Dialogs.Answer(Of CurveFitConfigurationForm)(
+            Sub(f)
+                f.TAB_Data.SelectedTab = f.TAB_EnthalpyData
+                For Each Cell As Object() In {New Object() {f.GRD_PressDensity, "20"}, New Object() {f.GRD_PressEnthalpy, "15"}}
+                    Cell(0).StartEditing(1, 1)
+                    Cell(0).EditText = Cell(1)
+                    Cell(0).FinishEditing(True)
+                Next
+                Titles = {f.GRD_Data.TextMatrix(0, 8), f.GRD_Data.TextMatrix(0, 18)}
+                f.BTN_Cancel.PerformClick()
+            End Sub)
+        FORMMDI.MNU_DatabaseFluid()
+        Assert.Equal({"H @ P=15", "Rho @ P=20"}, Titles)
     End Sub
 
     ' The steam tables against the verification values of the IAPWS-IF97 release (IAPWS R7-97(2012),

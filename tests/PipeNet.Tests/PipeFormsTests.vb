@@ -243,6 +243,40 @@ Public Class PipeFormsTests
         Assert.Equal(1.0!, PipeObj(1).AddLossObj.CalcTotalK(False, 1))
     End Sub
 
+    ' The fittings window's Area Changes, abrupt: Contraction to Pipe Area at area ratio 2 and
+    ' Expansion to Larger Area at 4, each added. K on the pipe's velocity (Idelchik): contraction
+    ' 0.5 (1 - 1/2)^0.75 = 0.29730, expansion (1 - 1/4)^2 = 0.5625; total 0.85980.
+    <Fact>
+    Public Sub AreaChangeKIsOnThePipesVelocity()
+        BuildTwoPressureModel()
+        Dim Shown As New List(Of Single)
+        Dialogs.Answer(Of PipeForm)(
+            Sub(frm)
+                ShowTabOf(frm.BTN_Losses, frm.TAB_Specs)
+                frm.BTN_Losses.PerformClick()
+                frm.BTN_OK.PerformClick()
+            End Sub)
+        Dialogs.Answer(Of AddLossPipeForm)(
+            Sub(frm)
+                ShowTabOf(frm.BTN_AddLoss, frm.TAB_Losses)
+                For Each Pick As Object() In {New Object() {frm.OPT_AreaChangeType_Cont_to_PipeArea, "2.00"}, New Object() {frm.OPT_AreaChangeType_Exp_to_LargerArea, "4.00"}}
+                    Pick(0).Checked = True
+                    frm.CMB_AreaChangeAreaRatio.SelectedIndex = frm.CMB_AreaChangeAreaRatio.FindStringExact(Pick(1))
+                    Shown.Add(CSng(frm.LBL_LossK_AreaChanges.Text))
+                    frm.BTN_AddLoss.PerformClick()
+                Next
+                Shown.Add(CSng(frm.LBL_TotalK_AreaChanges.Text))
+                frm.BTN_OK.PerformClick()
+            End Sub)
+        FORMWorkspace.WorkspacePipeIndex = 1
+        OpenSpecWindow()
+        Assert.Empty(Dialogs.Messages)
+        Assert.Equal(3, Shown.Count)
+        For Each Pair As Single() In {New Single() {Shown(0), 0.2973}, New Single() {Shown(1), 0.5625}, New Single() {Shown(2), 0.8598}}
+            Assert.InRange(Pair(0), Pair(1) - 0.0006!, Pair(1) + 0.0006!)
+        Next
+    End Sub
+
     ' System Properties lists the standard fluids of the shipped internal database, and the one
     ' picked and added becomes the project fluid with its database record (methane, molecular
     ' weight 16.043).
