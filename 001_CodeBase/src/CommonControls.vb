@@ -264,11 +264,14 @@ Partial Module CommonControls
         End If
     End Sub
 
-    ' Expand True opens the top level of the tree, False closes it.
+    ' Expand True opens the selected node's whole branch (the top level when none is selected),
+    ' False closes it.
     Friend Sub ExpandTreeView(ByVal Expand As Boolean, ByVal Tree As TreeView)
-        For Each Node As TreeNode In Tree.Nodes
+        Dim Branch As IEnumerable = If(Tree.SelectedNode Is Nothing, CType(Tree.Nodes, IEnumerable), {Tree.SelectedNode})
+        For Each Node As TreeNode In Branch
             If Expand Then
-                Node.Expand()
+                Node.ExpandAll()
+                Node.EnsureVisible()
             Else
                 Node.Collapse()
             End If

@@ -369,7 +369,7 @@ Partial Friend Class MaterialEditForm
         End If
         ' Expand is fixed at True, so this button only expands the node.
         Dim Expand As Boolean = True ' Expand node if True...Collapse node if False
-        If Expand Then TVW_Materials.SelectedNode.ExpandAll()
+        ExpandTreeView(Expand, TVW_Materials)
     End Sub
 
     Private Sub BTN_ExpandTree_Click(eventSender As System.Object, eventArgs As System.EventArgs) Handles BTN_ExpandTree.Click
