@@ -17,11 +17,12 @@ Friend Class AFTCheckedListBox
 
     Private BindStarted As Boolean = False
 
-    ' Mono leaves the top item past the last one when the box was filled while too small to show
-    ' one; it is put back when the box grows.
+    ' Mono leaves the top item past the first one (past the last when the box was too small to
+    ' show one) when the box was filled while too small to show them all; it is put back when the
+    ' box grows to show them all.
     Protected Overrides Sub OnSizeChanged(ByVal e As EventArgs)
         MyBase.OnSizeChanged(e)
-        If Items.Count > 0 AndAlso TopIndex >= Items.Count Then TopIndex = 0
+        If Items.Count > 0 AndAlso (TopIndex >= Items.Count OrElse Items.Count * ItemHeight <= ClientSize.Height) Then TopIndex = 0
     End Sub
 
     Friend Sub BindEnd() Implements AFTListControl.BindEnd

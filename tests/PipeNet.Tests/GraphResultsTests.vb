@@ -410,4 +410,14 @@ Public Class GraphResultsTests
         Assert.Empty(Dialogs.Messages)
     End Sub
 
+    ' Pipes 1, 2 and 3 in the Profile tab's pipe list, which shows them all: the top row is
+    ' "1 Pipe" (Mono left pipe 2 on top after the list was filled one pixel high).
+    <Fact>
+    Public Sub ProfilePipeListShowsItsFirstPipeOnTop()
+        RunBranchPath()
+        ProfileOf()
+        Dim List As CheckedListBox = FORMGraphData.chklst_ProfilePipes
+        Assert.Equal("1" & vbTab & "Pipe", List.GetItemText(List.Items(List.IndexFromPoint(4, List.ItemHeight \ 2))))
+    End Sub
+
 End Class
