@@ -286,8 +286,10 @@ Namespace DevExpress.XtraTreeList
             End If
             Dim g = e.Graphics
             Dim cache As New GraphicsCache(g)
-            ' In a multi-select list the selection (not the focused row) is drawn selected.
+            ' In a multi-select list the selection (not the focused row) is drawn selected; in a
+            ' single-select list the focused row, unless its appearance is turned off.
             Dim selected = Selection.Contains(node) OrElse (Not OptionsSelection.MultiSelect AndAlso (e.State And TreeNodeStates.Selected) <> 0)
+            If Not OptionsSelection.MultiSelect AndAlso Not OptionsSelection.EnableAppearanceFocusedRow Then selected = False
             Dim spans = ColumnSpans()
             If spans.Count = 0 Then
                 e.DrawDefault = True

@@ -420,4 +420,33 @@ Public Class GraphResultsTests
         Assert.Equal("1" & vbTab & "Pipe", List.GetItemText(List.Items(List.IndexFromPoint(4, List.ItemHeight \ 2))))
     End Sub
 
+    ' Profile of pipe 1: the tree's row clicked and kPa picked in its Units cell. The row keeps
+    ' its white back and its text is drawn dark on it (the tree turns the focused row's colours
+    ' off), as a screen copy of the Units cell shows, the window made tall enough to show it.
+    <Fact>
+    Public Sub PickedParameterRowIsDrawnWithItsText()
+        BuildTwoPressureModel()
+        RunAndShowGraphs()
+        ProfileOf(0)
+        With FORMGraphData.tvw_ProfileParameters
+            Dim Tree As DevExpress.XtraTreeList.TreeList = .tvw_Params
+            Tree.FocusedNode = Tree.Nodes(0)
+            GetType(DevExpress.XtraTreeList.TreeList).GetMethod("ShowEditorAt", Hidden).Invoke(Tree, {Tree.Nodes(0), .clUnitsDisp})
+            Dim Editor As ComboBox = CType(Tree.ActiveEditor, ComboBox)
+            Editor.SelectedIndex = Editor.Items.Cast(Of Object).ToList().FindIndex(Function(i) Editor.GetItemText(i) = "kPa")
+            Tree.CloseEditor()
+            FORMMDI.Height = 1000
+            Application.DoEvents()
+            Tree.Refresh()
+            Dim Cell As Drawing.Rectangle = Tree.RectangleToScreen(Tree.ViewInfo.RowsInfo(0).Cells.Single(Function(c) c.Column Is .clUnitsDisp).Bounds)
+            Using Shot As New Drawing.Bitmap(Cell.Width, Cell.Height)
+                Drawing.Graphics.FromImage(Shot).CopyFromScreen(Cell.Location, Drawing.Point.Empty, Cell.Size)
+                Dim Shades As List(Of Single) = (From x In Enumerable.Range(0, Cell.Width) From y In Enumerable.Range(0, Cell.Height) Select Shot.GetPixel(x, y).GetBrightness()).ToList()
+                Assert.Equal("kPa", Tree.Nodes(0).GetDisplayText(.clUnitsDisp))
+                Assert.Equal(1.0F, Shades.Max())
+                Assert.InRange(Shades.Min(), 0.0F, 0.3F)
+            End Using
+        End With
+    End Sub
+
 End Class
