@@ -590,9 +590,23 @@ Partial Friend Class GraphForm
     End Sub
 
     ''' <summary>
-    ''' Draws the selection box of a PFA graph over the chart while it is dragged.
+    ''' With Hot Spot on Graph checked, gives each drawn point of the data series a rectangle,
+    ''' where the pointer shows the point's values (GRA_Data_MouseMove). Draws the selection box
+    ''' of a PFA graph over the chart while it is dragged.
     ''' </summary>
     Private Sub GRA_Data_Paint(ByVal sender As Object, ByVal e As PaintEventArgs) Handles GRA_Data.Paint
+        JCTrects.Clear()
+        If GraphHotSpot AndAlso TypeOf GRA_Data.Diagram Is DevExpress.XtraCharts.XYDiagram2D Then
+            For s As Integer = 0 To GRA_Data.Series.Count - 1
+                If GRA_Data.Series(s) Is Jseries OrElse Not GRA_Data.Series(s).Visible Then Continue For
+                For p As Integer = 0 To GRA_Data.Series(s).Points.Count - 1
+                    Dim sp As DevExpress.XtraCharts.SeriesPoint = GRA_Data.Series(s).Points(p)
+                    If sp.IsEmpty Then Continue For
+                    Dim c As DevExpress.XtraCharts.ControlCoordinates = CType(GRA_Data.Diagram, DevExpress.XtraCharts.XYDiagram2D).DiagramToPoint(sp.NumericalArgument, sp.Values(0))
+                    If c.Visibility = DevExpress.Utils.DefaultBoolean.True Then JCTrects.Add(New Jrect With {.rect = New Rectangle(c.Point.X - 4, c.Point.Y - 4, 9, 9), .text = "", .point = New SeriesAndPointIndex(s, p, 0)})
+                Next
+            Next
+        End If
         If selectionRectangle.IsEmpty Then Exit Sub
         Using b As New SolidBrush(selectionRectColor)
             e.Graphics.FillRectangle(b, selectionRectangle)

@@ -449,4 +449,25 @@ Public Class GraphResultsTests
         End With
     End Sub
 
+    ' Profile of pipes 2 and 3 (500 ft each, J1 14.8 to J2 14.7 psia; laminar isothermal air,
+    ' so p^2 falls evenly along the path: J3 at 500 ft is sqrt((14.8^2 + 14.7^2) / 2) = 14.7501
+    ' psia) with Tools > Hot Spot on Graph checked: the pointer moved over the graph onto the
+    ' point at J3 shows the point's values above it.
+    <Fact>
+    Public Sub HotSpotOnGraphShowsThePointUnderThePointer()
+        RunBranchPath()
+        ProfileOf(1, 2)
+        FORMGraphData.btn_Apply.PerformClick()
+        FORMMenus.tb_GR_HotSpot.PerformClick()
+        Dim Chart As DevExpress.XtraCharts.ChartControl = FORMGraph.GRA_Data
+        Chart.Refresh()
+        Dim J3 As Drawing.Point = CType(Chart.Diagram, DevExpress.XtraCharts.XYDiagram2D).DiagramToPoint(500, 14.7501).Point
+        For Each Pointer As Drawing.Point In {New Drawing.Point(J3.X, J3.Y + 40), J3}
+            GetType(Control).GetMethod("OnMouseMove", Hidden).Invoke(Chart, {New MouseEventArgs(MouseButtons.None, 0, Pointer.X, Pointer.Y, 0)})
+            Chart.Update()
+        Next
+        Dim Tip As String = CStr(GetType(C1.Win.C1SuperTooltip.C1SuperTooltip).GetField("_shownText", Hidden).GetValue(FORMGraph.tt_graph))
+        Assert.Equal("Pressure Static|Flow Length (feet)     : 500.00|Pressure Static (psia) : 14.75", Replace(Replace(Tip, ChrW(160), " "), vbCrLf, "|"))
+    End Sub
+
 End Class
