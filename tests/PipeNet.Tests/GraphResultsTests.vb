@@ -410,4 +410,64 @@ Public Class GraphResultsTests
         Assert.Empty(Dialogs.Messages)
     End Sub
 
+    ' Pipes 1, 2 and 3 in the Profile tab's pipe list, which shows them all: the top row is
+    ' "1 Pipe" (Mono left pipe 2 on top after the list was filled one pixel high).
+    <Fact>
+    Public Sub ProfilePipeListShowsItsFirstPipeOnTop()
+        RunBranchPath()
+        ProfileOf()
+        Dim List As CheckedListBox = FORMGraphData.chklst_ProfilePipes
+        Assert.Equal("1" & vbTab & "Pipe", List.GetItemText(List.Items(List.IndexFromPoint(4, List.ItemHeight \ 2))))
+    End Sub
+
+    ' Profile of pipe 1: the tree's row clicked and kPa picked in its Units cell. The row keeps
+    ' its white back and its text is drawn dark on it (the tree turns the focused row's colours
+    ' off), as a screen copy of the Units cell shows, the window made tall enough to show it.
+    <Fact>
+    Public Sub PickedParameterRowIsDrawnWithItsText()
+        BuildTwoPressureModel()
+        RunAndShowGraphs()
+        ProfileOf(0)
+        With FORMGraphData.tvw_ProfileParameters
+            Dim Tree As DevExpress.XtraTreeList.TreeList = .tvw_Params
+            Tree.FocusedNode = Tree.Nodes(0)
+            GetType(DevExpress.XtraTreeList.TreeList).GetMethod("ShowEditorAt", Hidden).Invoke(Tree, {Tree.Nodes(0), .clUnitsDisp})
+            Dim Editor As ComboBox = CType(Tree.ActiveEditor, ComboBox)
+            Editor.SelectedIndex = Editor.Items.Cast(Of Object).ToList().FindIndex(Function(i) Editor.GetItemText(i) = "kPa")
+            Tree.CloseEditor()
+            FORMMDI.Height = 1000
+            Application.DoEvents()
+            Tree.Refresh()
+            Dim Cell As Drawing.Rectangle = Tree.RectangleToScreen(Tree.ViewInfo.RowsInfo(0).Cells.Single(Function(c) c.Column Is .clUnitsDisp).Bounds)
+            Using Shot As New Drawing.Bitmap(Cell.Width, Cell.Height)
+                Drawing.Graphics.FromImage(Shot).CopyFromScreen(Cell.Location, Drawing.Point.Empty, Cell.Size)
+                Dim Shades As List(Of Single) = (From x In Enumerable.Range(0, Cell.Width) From y In Enumerable.Range(0, Cell.Height) Select Shot.GetPixel(x, y).GetBrightness()).ToList()
+                Assert.Equal("kPa", Tree.Nodes(0).GetDisplayText(.clUnitsDisp))
+                Assert.Equal(1.0F, Shades.Max())
+                Assert.InRange(Shades.Min(), 0.0F, 0.3F)
+            End Using
+        End With
+    End Sub
+
+    ' Profile of pipes 2 and 3 (500 ft each, J1 14.8 to J2 14.7 psia; laminar isothermal air,
+    ' so p^2 falls evenly along the path: J3 at 500 ft is sqrt((14.8^2 + 14.7^2) / 2) = 14.7501
+    ' psia) with Tools > Hot Spot on Graph checked: the pointer moved over the graph onto the
+    ' point at J3 shows the point's values above it.
+    <Fact>
+    Public Sub HotSpotOnGraphShowsThePointUnderThePointer()
+        RunBranchPath()
+        ProfileOf(1, 2)
+        FORMGraphData.btn_Apply.PerformClick()
+        FORMMenus.tb_GR_HotSpot.PerformClick()
+        Dim Chart As DevExpress.XtraCharts.ChartControl = FORMGraph.GRA_Data
+        Chart.Refresh()
+        Dim J3 As Drawing.Point = CType(Chart.Diagram, DevExpress.XtraCharts.XYDiagram2D).DiagramToPoint(500, 14.7501).Point
+        For Each Pointer As Drawing.Point In {New Drawing.Point(J3.X, J3.Y + 40), J3}
+            GetType(Control).GetMethod("OnMouseMove", Hidden).Invoke(Chart, {New MouseEventArgs(MouseButtons.None, 0, Pointer.X, Pointer.Y, 0)})
+            Chart.Update()
+        Next
+        Dim Tip As String = CStr(GetType(C1.Win.C1SuperTooltip.C1SuperTooltip).GetField("_shownText", Hidden).GetValue(FORMGraph.tt_graph))
+        Assert.Equal("Pressure Static|Flow Length (feet)     : 500.00|Pressure Static (psia) : 14.75", Replace(Replace(Tip, ChrW(160), " "), vbCrLf, "|"))
+    End Sub
+
 End Class
