@@ -343,7 +343,7 @@ Partial Friend Class OutputForm
 			Loop Until TempCol = NewCol Or TempCol = Offset Or TempCol = LocalGrid.Cols - 1 + Offset Or TempIndex + Direction = 0 Or TempIndex + Direction = LocalGrid.Cols - Offset
 
 			LocalDisplayOrderStruct(TempIndex) = TempStruct
-			LocalDisplayOrderStruct(TempIndex).GridColumn = NewCol
+			LocalDisplayOrderStruct(TempIndex).GridColumn = NewCol - Offset
 
 		Catch ex As Exception
 		End Try

@@ -576,7 +576,8 @@ Partial Module SolveMod
     ''' or junction chokes), a warning for each choked pipe and junction among the general
     ''' warnings, and, when a pipe has a heat transfer model, the pipe heat transfer table
     ''' (GRD_PipeHeatTransfer, beside the pipe table): the Output Control's heat transfer
-    ''' parameters (DisplayOrderPipeHT) of each pipe in number order, N/A where a pipe has none.
+    ''' parameters (DisplayOrderPipeHT) of each pipe in number order, N/A where a pipe has none,
+    ''' behind its results diagram column while that is shown (as the compressor summary).
     ''' </summary>
     Friend Sub ShowChokingAndHeatTransfer()
         Dim Values() As Double = Nothing
@@ -605,10 +606,12 @@ Partial Module SolveMod
             If Not IsHeatTransferModeled() OrElse Not PipeOutputOrder.Skip(1).Any(Function(i) PipeObj(i).HeatTransferModel <> 0) Then Exit Sub
             Dim Order() As OutputDisplayStruct = OutputData.DisplayOrderPipeHT
             Dim NumCols As Integer = If(Order Is Nothing, 0, Math.Min(OutputData.NumPipeHTParamsUsed, Order.GetUpperBound(0)))
+            Dim Shift As Integer = OutputData.ShowResultsDiagCol
             With .GRD_PipeHeatTransfer
                 .Tag = FORMOutput.GridTagPipeHeatTransfer
-                .Rows = PipeOutputOrder.GetUpperBound(0) + 1 : .Cols = NumCols + 1 : .FixedRows = 1 : .FixedCols = 1
+                .Rows = PipeOutputOrder.GetUpperBound(0) + 1 : .Cols = NumCols + Shift + 1 : .FixedRows = 1 : .FixedCols = 1
                 .set_TextMatrix(0, 0, "Pipe")
+                If Shift > 0 Then .set_TextMatrix(0, 1, "Results" & vbCrLf & "Diagram")
                 For r As Integer = 1 To .Rows - 1
                     .set_TextMatrix(r, 0, ToSTR(PipeObj(PipeOutputOrder(r)).Number))
                     .set_RowData(r, PipeOutputOrder(r))
@@ -616,7 +619,7 @@ Partial Module SolveMod
                 For c As Integer = 1 To NumCols
                     Order(c).GridColumn = c
                     Units = If(Order(c).OutputDisplayUnits = "None", "", Order(c).OutputDisplayUnits)
-                    .set_TextMatrix(0, c, PipeHTOutputParams(Order(c).ParamID).HeaderNoUnits & If(Len(Units) > 0, vbCrLf & "(" & Units & ")", ""))
+                    .set_TextMatrix(0, c + Shift, PipeHTOutputParams(Order(c).ParamID).HeaderNoUnits & If(Len(Units) > 0, vbCrLf & "(" & Units & ")", ""))
                     GetPipeHTOutputVars(Values, Order(c).ParamID, Units)
                     ' In the output number format, on the column's smallest and largest magnitudes.
                     Dim Low, High As Double
@@ -624,11 +627,11 @@ Partial Module SolveMod
                     For r As Integer = 1 To .Rows - 1
                         Dim p As Integer = PipeOutputOrder(r)
                         If Order(c).ParamID = PipeHTOutputEnum.pipehtoutName Then
-                            .set_TextMatrix(r, c, PipeObj(p).Name)
+                            .set_TextMatrix(r, c + Shift, PipeObj(p).Name)
                         ElseIf Values(p) <= GetSpecialOutputFlags(0, True) Then
-                            .set_TextMatrix(r, c, GetSpecialOutputText(Values(p)))
+                            .set_TextMatrix(r, c + Shift, GetSpecialOutputText(Values(p)))
                         Else
-                            .set_TextMatrix(r, c, OutputNumberText(Values(p), Low, High))
+                            .set_TextMatrix(r, c + Shift, OutputNumberText(Values(p), Low, High))
                         End If
                     Next r
                 Next c

@@ -119,17 +119,18 @@ Public Class GraphOutputTests
         Assert.InRange(PipeResults(1).Mdot, 0.0119 * 0.98, 0.0119 * 1.02)
     End Sub
 
-    ' A press and release of the left button on a cell of the grid, as the mouse gives them.
-    Private Shared Sub ClickCell(ByVal Grid As Control, ByVal Row As Integer, ByVal Col As Integer)
+    ' A press and release of Button (the left) on a cell of the grid, near its left edge or, AtRight,
+    ' its right edge (a cell button), as the mouse gives them.
+    Friend Shared Sub ClickCell(ByVal Grid As Control, ByVal Row As Integer, ByVal Col As Integer, Optional ByVal Button As MouseButtons = MouseButtons.Left, Optional ByVal AtRight As Boolean = False)
         Dim Flags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
         Dim Cell As Drawing.Rectangle = CType(GetType(C1.Win.C1FlexGrid.C1FlexGridBase).GetMethod("CellRect", Flags).Invoke(Grid, {Row, Col}), Drawing.Rectangle)
-        Dim Mouse As New MouseEventArgs(MouseButtons.Left, 1, Cell.X + 3, Cell.Y + 3, 0)
+        Dim Mouse As New MouseEventArgs(Button, 1, If(AtRight, Cell.Right - 3, Cell.X + 3), Cell.Y + 3, 0)
         For Each Handler As String In {"OnMouseMove", "OnMouseDown", "OnMouseUp"}
             Grid.GetType().GetMethod(Handler, Flags).Invoke(Grid, {Mouse})
         Next
     End Sub
 
-    Private Shared Function ColumnOf(ByVal Grid As RENVEVIAGrid, ByVal Header As String) As Integer
+    Friend Shared Function ColumnOf(ByVal Grid As RENVEVIAGrid, ByVal Header As String) As Integer
         Return Enumerable.Range(1, Grid.Cols - 1).First(Function(c) Grid.TextMatrix(0, c).Replace(vbCrLf, " ").StartsWith(Header))
     End Function
 

@@ -761,4 +761,89 @@ Public Class OutputSummaryTests
         Next
     End Sub
 
+    ' SolverTests' convective pipe (250 ft x 0.1 ft, 42 psia at 150 deg. F to 37 psia, 35 deg. F
+    ' outside) with an interior film of 5 Btu/hr-ft2-R, the wall (k 26 Btu/hr-ft-R, 0.15 in),
+    ' insulation #1 (k 0.03, 1.5 in) and an exterior film of 3, run. Hand at the inlet, per ft in
+    ' series: R = 1/(5 pi 0.1) + ln(0.0625/0.05)/(2 pi 26) + ln(0.1875/0.0625)/(2 pi 0.03) + 1/(3
+    ' 2 pi 0.1875) = 0.63662 + 0.0013659 + 5.82832 + 0.28294 = 6.74925 hr-ft-R/Btu, q = (494.67 -
+    ' 609.67) / R = -17.0389 Btu/hr-ft: the inner wall at 609.67 + 0.63662 q = 598.823 R (139.153
+    ' deg. F, 59.529 deg. C), the wall's outside 598.799 R (139.129 deg. F, 59.516 deg. C), the
+    ' insulation's outside 499.491 R (39.821 deg. F). Returns the Heat Transfer table.
+    Private Shared Function RunInsulatedPipe() As RENVEVIAGrid
+        SolverTests.RunHeatTransferPipe(Sub(f) SolverTests.SetConvectiveGrid(f, {"5", "26", "0.15", "0.03", "1.5", "3"}))
+        Assert.Empty(Dialogs.Messages)
+        FORMMDI.SetActiveForm(FORMOutput)
+        Return FORMOutput.GRD_PipeHeatTransfer
+    End Function
+
+    ''' <summary>A double-click on the heading of Grid's column Col, deg. C picked in the unit change.</summary>
+    Private Shared Sub ColumnToDegC(ByVal Grid As RENVEVIAGrid, ByVal Col As Integer)
+        Dialogs.Answer(Of UnitChangeForm)(Sub(f)
+                                              f.LST_Units.SelectedIndex = f.LST_Units.FindStringExact("deg. C")
+                                              f.BTN_OK.PerformClick()
+                                          End Sub)
+        GraphOutputTests.ClickCell(Grid, 0, Col)
+        GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Grid, {EventArgs.Empty})
+    End Sub
+
+    ' The insulated pipe's T Inlet Wall Inside changed to deg. C by a double-click on its heading:
+    ' that column shows the inner wall's 59.529 deg. C, T Fluid Outlet stays in deg. F, and so after
+    ' the next run.
+    <Fact>
+    Public Sub HeatTransferTableUnitChangeOfTheClickedColumn()
+        Dim Grid As RENVEVIAGrid = RunInsulatedPipe()
+        ColumnToDegC(Grid, GraphOutputTests.ColumnOf(Grid, "T Inlet Wall Inside"))
+        For Each Run As Boolean In {False, True}
+            If Run Then FORMMDI.MNU_AnalysisRun()
+            Dim Col As Integer = GraphOutputTests.ColumnOf(Grid, "T Inlet Wall Inside")
+            Assert.EndsWith("(deg. C)", Grid.TextMatrix(0, Col))
+            Assert.InRange(CDbl(Grid.TextMatrix(1, Col)), 59.529 - 0.01, 59.529 + 0.01)
+            Assert.EndsWith("(deg. F)", Grid.TextMatrix(0, GraphOutputTests.ColumnOf(Grid, "T Fluid Outlet")))
+        Next
+        Assert.Empty(Dialogs.Messages)
+    End Sub
+
+    ' The insulated pipe's T Inlet Wall Outside dragged by its heading to column 2, before Name (the
+    ' grid raising BeforeDragColumn, moving the column and raising AfterDragColumn), then changed
+    ' to deg. C by a double-click on its heading there: the next run shows Results Diagram, T Inlet
+    ' Wall Outside (the wall's outside, 59.516 deg. C), Name, T Fluid Inlet.
+    <Fact>
+    Public Sub HeatTransferTableColumnDragMovesTheDraggedColumn()
+        Dim Grid As RENVEVIAGrid = RunInsulatedPipe()
+        Dim From As Integer = GraphOutputTests.ColumnOf(Grid, "T Inlet Wall Outside")
+        Dim Raise = Sub(Name As String, e As C1.Win.C1FlexGrid.DragRowColEventArgs) CType(GetType(C1.Win.C1FlexGrid.C1FlexGridBase).GetField(Name & "Event", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Grid), [Delegate]).DynamicInvoke(Grid, e)
+        Dim Before As New C1.Win.C1FlexGrid.DragRowColEventArgs(0, From, 2)
+        Raise("BeforeDragColumn", Before)
+        Assert.False(Before.Cancel)
+        Grid.ColPosition(From) = 2
+        Raise("AfterDragColumn", New C1.Win.C1FlexGrid.DragRowColEventArgs(0, From, 2))
+        ColumnToDegC(Grid, 2)
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.Equal({"Results", "T Inlet Wall Outside", "Name", "T Fluid Inlet"}, Enumerable.Range(1, 4).Select(Function(c) Grid.TextMatrix(0, c).Split(CChar(vbCr))(0)))
+        Assert.EndsWith("(deg. C)", Grid.TextMatrix(0, 2))
+        Assert.InRange(CDbl(Grid.TextMatrix(1, 2)), 59.516 - 0.01, 59.516 + 0.01)
+        Assert.Empty(Dialogs.Messages)
+    End Sub
+
+    ' The insulated pipe's T Fluid Inlet cell clicked, then pressed with the right button: the menu
+    ' offers Pipe Results Diagram..., which opens the pipe's results diagram.
+    <Fact>
+    Public Sub HeatTransferTableRightPressOffersThePipeResultsDiagram()
+        Dim Grid As RENVEVIAGrid = RunInsulatedPipe()
+        Dim Col As Integer = GraphOutputTests.ColumnOf(Grid, "T Fluid Inlet")
+        GraphOutputTests.ClickCell(Grid, 1, Col)
+        GraphOutputTests.ClickCell(Grid, 1, Col, MouseButtons.Right)
+        Assert.True(FORMOutput.mPipeHxResultsDiagram.Visible)
+        Dim Title As String = ""
+        Dialogs.Answer(Of ResultsDiagramForm)(Sub(f)
+                                                  Title = f.Text
+                                                  f.BTN_Close.PerformClick()
+                                              End Sub)
+        GetType(ToolStrip).GetMethod("OnItemClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(FORMOutput.mQuickGraphUnits, {New ToolStripItemClickedEventArgs(FORMOutput.mPipeHxResultsDiagram)})
+        Assert.Equal("Pipe Heat Transfer Results Diagram", Title)
+        Assert.Empty(Dialogs.Messages)
+    End Sub
+
 End Class

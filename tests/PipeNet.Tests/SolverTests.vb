@@ -687,7 +687,7 @@ Public Class SolverTests
 
     ' One pipe of 250 ft x 0.1 ft from 42 psia at 150 deg. F to 37 psia, its window filled by Act,
     ' run by the default Length March with Mach Number Limits set in the Solution Control.
-    Private Shared Sub RunHeatTransferPipe(ByVal Act As Action(Of PipeForm))
+    Friend Shared Sub RunHeatTransferPipe(ByVal Act As Action(Of PipeForm))
         BuildTwoPressureModel(42, 150, 250, 0.1)
         JctObj(JctIndexFromTag(2)).JPresKnown.Pressure = 37
         SetPipeInWindow(Act)
@@ -751,7 +751,7 @@ Public Class SolverTests
     ' Pipe 1's window, convective heat transfer to 35 deg. F: the interior film's source and its
     ' coefficient, the wall's conductivity and thickness, insulation #1's (applied when given) and
     ' the exterior coefficient, in Btu/hr-ft2-R, Btu/hr-ft-R and inches.
-    Private Shared Sub SetConvectiveGrid(ByVal f As PipeForm, ByVal Data() As String)
+    Friend Shared Sub SetConvectiveGrid(ByVal f As PipeForm, ByVal Data() As String)
         f.CMB_HeatTransferModel.SelectedIndex = f.CMB_HeatTransferModel.AFTListGetIndex(2)
         f.TXT_TAmb.Text = "35"
         Change_ComboBox_ListIndex(f.CMB_TAmbUnits, "deg. F", False, False, False)
@@ -785,7 +785,7 @@ Public Class SolverTests
         Dim Grid As RENVEVIAGrid = FORMOutput.GRD_PipeHeatTransfer
         Assert.True(FORMOutput.TAB_PipeOutput.TabPages.Contains(Grid.Parent))
         Dim Cell As Func(Of String, String) = Function(Header) Grid.TextMatrix(1, Enumerable.Range(1, Grid.Cols - 1).First(Function(c) Grid.TextMatrix(0, c).StartsWith(Header & vbCrLf)))
-        Assert.Equal("(deg. F)", Grid.TextMatrix(0, 2).Split(CChar(vbLf)).Last())
+        Assert.Equal("(deg. F)", Grid.TextMatrix(0, 3).Split(CChar(vbLf)).Last())
         Assert.InRange(CDbl(Cell("T Inlet Wall Inside")), 100.76 - 0.02, 100.76 + 0.02)
         Assert.InRange(CDbl(Cell("T Inlet Wall Outside")), 100.65 - 0.02, 100.65 + 0.02)
         Assert.InRange(CDbl(Cell("T Ambient")), 34.99, 35.01)
