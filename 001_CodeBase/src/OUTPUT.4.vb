@@ -1022,9 +1022,9 @@ Partial Module OUTPUT
     ''' The texts and values of a pipe's heat transfer results diagram (ResultsDiagramForm). The
     ''' region slots are 0 bulk fluid, 1 inner wall, 2 outer wall and 3 to 5 the insulation
     ''' layers; ParamName holds each region's inlet temperature and ValueText its outlet one, as
-    ''' numbers in TempUnits (the preferred temperature units). The steady results give the fluid,
-    ''' inner wall and outer surface temperatures, so no insulation region is drawn (NumRegions 0)
-    ''' and slots 3 to 5 stay empty. AmbientTempText is the ambient temperature, and
+    ''' numbers in TempUnits (the preferred temperature units): the fluid, the inner wall, the
+    ''' wall's outside and the outside of each applied insulation layer in turn (NumRegions of
+    ''' them; the other slots stay empty). AmbientTempText is the ambient temperature, and
     ''' ResultsDiagValues(1 To NumPipeParams) the values of PipeParams in ParamDispUnitsLabel units.
     ''' </summary>
     Public Sub GetPipeHTResultStrings(ByVal PipeIndex As Integer, ByRef NumRegions As Integer, ByRef ParamName() As String, ByRef ValueText() As String,
@@ -1043,14 +1043,30 @@ Partial Module OUTPUT
         ValueText(0) = ToSTR(CSng(PipeResultValue(PipeIndex, PipeOutputParameters.OUT_PIPE_T_OUT, TempUnits)))
         ParamName(1) = ToSTR(CSng(PipeResultValue(PipeIndex, PipeOutputParameters.OUT_PIPE_TWALL_IN, TempUnits)))
         ValueText(1) = ToSTR(CSng(PipeResultValue(PipeIndex, PipeOutputParameters.OUT_PIPE_TWALL_OUT, TempUnits)))
-        ParamName(2) = ToSTR(CSng(PipeResultValue(PipeIndex, PipeOutputParameters.OUT_PIPE_TOUTERSURF_IN, TempUnits)))
-        ValueText(2) = ToSTR(CSng(PipeResultValue(PipeIndex, PipeOutputParameters.OUT_PIPE_TOUTERSURF_OUT, TempUnits)))
+        ParamName(2) = PipeHTResultText(PipeIndex, PipeHTOutputEnum.pipehtoutTOutWallInlet, TempUnits)
+        ValueText(2) = PipeHTResultText(PipeIndex, PipeHTOutputEnum.pipehtoutTOutWallOutlet, TempUnits)
+        For i = 1 To 3
+            If PipeObj(PipeIndex).HTResistance(i + 2).Applied <> 0 Then
+                NumRegions = NumRegions + 1
+                ParamName(NumRegions + 2) = PipeHTResultText(PipeIndex, PipeHTOutputEnum.pipehtoutTInsul1Inlet + i - 1, TempUnits)
+                ValueText(NumRegions + 2) = PipeHTResultText(PipeIndex, PipeHTOutputEnum.pipehtoutTInsul1Outlet + i - 1, TempUnits)
+            End If
+        Next i
         AmbientTempText = ToSTR(CSng(PipeResultValue(PipeIndex, PipeOutputParameters.OUT_PIPE_TAMB, TempUnits)))
 
         For i = 1 To NumPipeParams
             ResultsDiagValues(i) = PipeResultValue(PipeIndex, PipeParams(i), ParamDispUnitsLabel(i))
         Next i
     End Sub
+
+    ''' <summary>
+    ''' One pipe's value of heat transfer result ParamID (a PipeHTOutputEnum) in Units, as text.
+    ''' </summary>
+    Private Function PipeHTResultText(ByVal PipeIndex As Integer, ByVal ParamID As Integer, ByVal Units As String) As String
+        Dim Values() As Double = Nothing
+        GetPipeHTOutputVars(Values, ParamID, Units)
+        Return ToSTR(CSng(Values(PipeIndex)))
+    End Function
 
     ''' <summary>
     ''' One pipe's value of pipe result ParamID in Units.

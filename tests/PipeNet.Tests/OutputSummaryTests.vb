@@ -846,4 +846,31 @@ Public Class OutputSummaryTests
         Assert.Empty(Dialogs.Messages)
     End Sub
 
+    ' The "..." button of the insulated pipe's cell in the Results Diagram column (column 1), begun
+    ' editing and clicked: the diagram's Outer Wall at the inlet is the wall's outside, 139.129 deg.
+    ' F, and insulation #1 is drawn around it (a third ring at each end) with its outside, 39.821
+    ' deg. F.
+    <Fact>
+    Public Sub HeatTransferResultsDiagramShowsTheWallsOutsideAndTheInsulation()
+        Dim Grid As RENVEVIAGrid = RunInsulatedPipe()
+        Assert.Equal("Results", Grid.TextMatrix(0, 1).Split(CChar(vbCr))(0))
+        Dim Inlet As New Dictionary(Of String, Double)
+        Dim Rings As Integer
+        Dialogs.Answer(Of ResultsDiagramForm)(Sub(f)
+                                                  Dim Texts = f.GoView1.Document.OfType(Of Northwoods.Go.GoText)().ToList()
+                                                  For Each Region As String In {"Outer Wall", "Insulation #1"}
+                                                      Dim Label = Texts.First(Function(t) t.Text = Region)
+                                                      Inlet(Region) = CDbl(Texts.First(Function(t) t.Top = Label.Top AndAlso t.Left < Label.Left).Text)
+                                                  Next
+                                                  Rings = f.GoView1.Document.OfType(Of Northwoods.Go.GoEllipse)().Count()
+                                                  f.BTN_Close.PerformClick()
+                                              End Sub)
+        Grid.StartEditing(1, 1)
+        GraphOutputTests.ClickCell(Grid, 1, 1, MouseButtons.Left, True)
+        Assert.Empty(Dialogs.Messages)
+        Assert.InRange(Inlet("Outer Wall"), 139.129 - 0.01, 139.129 + 0.01)
+        Assert.InRange(Inlet("Insulation #1"), 39.821 - 0.01, 39.821 + 0.01)
+        Assert.Equal(6, Rings)
+    End Sub
+
 End Class
