@@ -827,9 +827,9 @@ End Sub
                     nObj = JctIndexFromRow(ix)
                     If JctObj(nObj).ShowInOutput Then
                         ir = ir + 1
-                        ' Same grouping as the pipe transient grid, with ir counting only the
-                        ' shown junctions.
-                        nColIndex = (ir - 1) * nTimeStepCount + 1 + ic \ COMPDATA.TransientControl.Frequency
+                        ' The row whose RowData is this junction and whose label is this time, as
+                        ' the table writes it: after a sort the rows are in another order.
+                        nColIndex = Enumerable.Range(1, .Rows - 1).First(Function(r) Val(CStr(.RowData(r))) = nObj AndAlso .TextMatrix(r, 0) = ToSTR(JctObj(nObj).Number) & " (" & FORMOutput.CurrentTimeText(ic, True) & ")")
                         If JunctionOutput(nObj) > GetSpecialOutputFlags(0, True) Then
                             sItemString = FormattedNumber(JunctionOutput(nObj), mnOutputMin, mnOutputMax, COMPDATA.OutputData.Digits)
                         Else

@@ -873,4 +873,40 @@ Public Class OutputSummaryTests
         Assert.Equal(6, Rings)
     End Sub
 
+    ' A time simulation of the two-pressure model (J1 falling from 20 psia at 0 s to 16 psia at 1
+    ' s, steps of 0.5 s; J2 14.7 psia), its junction transient table sorted by P Stag. In (J2's
+    ' rows first), then that column changed to kPa: each row shows its own junction and time,
+    ' J2 14.7 x 6.894757 = 101.35 kPa, J1 20, 18 and 16 psia = 137.90, 124.11 and 110.32 kPa.
+    <Fact>
+    Public Sub JunctionTransientUnitChangeAfterASortKeepsEachRowsJunction()
+        BuildTwoPressureModel(20, 68, 1000, 0.01)
+        With JctObj(JctIndexFromTag(1)).JPresKnown
+            .ClearAllTransientData(0)
+            .TransientData(0).AddXYData(0, 20, 1, 0, False)
+            .TransientData(0).AddXYData(1, 16, 1, 0, False)
+            .TransientData(0).YUnits(1) = "psia"
+        End With
+        XTSEnabled = True
+        TransientTests.SetTimes(0.5, 1)
+        FORMMDI.MNU_AnalysisRun()
+        FORMMDI.SetActiveForm(FORMOutput)
+        Dim Grid As RENVEVIAGrid = FORMOutput.GRD_JunctionTransient
+        FORMOutput.TAB_JunctionOutput.SelectedTab = CType(Grid.Parent, C1.Win.C1Command.C1DockingTabPage)
+        Dim Col As Integer = GraphOutputTests.ColumnOf(Grid, "P Stag. In")
+        GraphOutputTests.ClickCell(Grid, 1, Col)
+        FORMMenus.tb_Output_SortOutput.PerformClick()
+        Assert.StartsWith("2 (", Grid.TextMatrix(1, 0))
+        Dialogs.Answer(Of UnitChangeForm)(Sub(f)
+                                              f.LST_Units.SelectedIndex = f.LST_Units.FindStringExact("kPa")
+                                              f.BTN_OK.PerformClick()
+                                          End Sub)
+        GraphOutputTests.ClickCell(Grid, 0, Col)
+        GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Grid, {EventArgs.Empty})
+        Assert.Empty(Dialogs.Messages)
+        Dim Shown = Enumerable.Range(1, Grid.Rows - 1).ToDictionary(Function(r) Grid.TextMatrix(r, 0), Function(r) CDbl(Grid.TextMatrix(r, Col)))
+        For Each Row As Object() In {New Object() {"2 (0 seconds)", 101.35}, New Object() {"2 (1 seconds)", 101.35}, New Object() {"1 (0 seconds)", 137.9}, New Object() {"1 (0.5 seconds)", 124.11}, New Object() {"1 (1 seconds)", 110.32}}
+            Assert.InRange(Shown(CStr(Row(0))), CDbl(Row(1)) - 0.06, CDbl(Row(1)) + 0.06)
+        Next
+    End Sub
+
 End Class
