@@ -761,4 +761,152 @@ Public Class OutputSummaryTests
         Next
     End Sub
 
+    ' SolverTests' convective pipe (250 ft x 0.1 ft, 42 psia at 150 deg. F to 37 psia, 35 deg. F
+    ' outside) with an interior film of 5 Btu/hr-ft2-R, the wall (k 26 Btu/hr-ft-R, 0.15 in),
+    ' insulation #1 (k 0.03, 1.5 in) and an exterior film of 3, run. Hand at the inlet, per ft in
+    ' series: R = 1/(5 pi 0.1) + ln(0.0625/0.05)/(2 pi 26) + ln(0.1875/0.0625)/(2 pi 0.03) + 1/(3
+    ' 2 pi 0.1875) = 0.63662 + 0.0013659 + 5.82832 + 0.28294 = 6.74925 hr-ft-R/Btu, q = (494.67 -
+    ' 609.67) / R = -17.0389 Btu/hr-ft: the inner wall at 609.67 + 0.63662 q = 598.823 R (139.153
+    ' deg. F, 59.529 deg. C), the wall's outside 598.799 R (139.129 deg. F, 59.516 deg. C), the
+    ' insulation's outside 499.491 R (39.821 deg. F). Returns the Heat Transfer table.
+    Private Shared Function RunInsulatedPipe() As RENVEVIAGrid
+        SolverTests.RunHeatTransferPipe(Sub(f) SolverTests.SetConvectiveGrid(f, {"5", "26", "0.15", "0.03", "1.5", "3"}))
+        Assert.Empty(Dialogs.Messages)
+        FORMMDI.SetActiveForm(FORMOutput)
+        Return FORMOutput.GRD_PipeHeatTransfer
+    End Function
+
+    ''' <summary>A double-click on the heading of Grid's column Col, deg. C picked in the unit change.</summary>
+    Private Shared Sub ColumnToDegC(ByVal Grid As RENVEVIAGrid, ByVal Col As Integer)
+        Dialogs.Answer(Of UnitChangeForm)(Sub(f)
+                                              f.LST_Units.SelectedIndex = f.LST_Units.FindStringExact("deg. C")
+                                              f.BTN_OK.PerformClick()
+                                          End Sub)
+        GraphOutputTests.ClickCell(Grid, 0, Col)
+        GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Grid, {EventArgs.Empty})
+    End Sub
+
+    ' The insulated pipe's T Inlet Wall Inside changed to deg. C by a double-click on its heading:
+    ' that column shows the inner wall's 59.529 deg. C, T Fluid Outlet stays in deg. F, and so after
+    ' the next run.
+    <Fact>
+    Public Sub HeatTransferTableUnitChangeOfTheClickedColumn()
+        Dim Grid As RENVEVIAGrid = RunInsulatedPipe()
+        ColumnToDegC(Grid, GraphOutputTests.ColumnOf(Grid, "T Inlet Wall Inside"))
+        For Each Run As Boolean In {False, True}
+            If Run Then FORMMDI.MNU_AnalysisRun()
+            Dim Col As Integer = GraphOutputTests.ColumnOf(Grid, "T Inlet Wall Inside")
+            Assert.EndsWith("(deg. C)", Grid.TextMatrix(0, Col))
+            Assert.InRange(CDbl(Grid.TextMatrix(1, Col)), 59.529 - 0.01, 59.529 + 0.01)
+            Assert.EndsWith("(deg. F)", Grid.TextMatrix(0, GraphOutputTests.ColumnOf(Grid, "T Fluid Outlet")))
+        Next
+        Assert.Empty(Dialogs.Messages)
+    End Sub
+
+    ' The insulated pipe's T Inlet Wall Outside dragged by its heading to column 2, before Name (the
+    ' grid raising BeforeDragColumn, moving the column and raising AfterDragColumn), then changed
+    ' to deg. C by a double-click on its heading there: the next run shows Results Diagram, T Inlet
+    ' Wall Outside (the wall's outside, 59.516 deg. C), Name, T Fluid Inlet.
+    <Fact>
+    Public Sub HeatTransferTableColumnDragMovesTheDraggedColumn()
+        Dim Grid As RENVEVIAGrid = RunInsulatedPipe()
+        Dim From As Integer = GraphOutputTests.ColumnOf(Grid, "T Inlet Wall Outside")
+        Dim Raise = Sub(Name As String, e As C1.Win.C1FlexGrid.DragRowColEventArgs) CType(GetType(C1.Win.C1FlexGrid.C1FlexGridBase).GetField(Name & "Event", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Grid), [Delegate]).DynamicInvoke(Grid, e)
+        Dim Before As New C1.Win.C1FlexGrid.DragRowColEventArgs(0, From, 2)
+        Raise("BeforeDragColumn", Before)
+        Assert.False(Before.Cancel)
+        Grid.ColPosition(From) = 2
+        Raise("AfterDragColumn", New C1.Win.C1FlexGrid.DragRowColEventArgs(0, From, 2))
+        ColumnToDegC(Grid, 2)
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.Equal({"Results", "T Inlet Wall Outside", "Name", "T Fluid Inlet"}, Enumerable.Range(1, 4).Select(Function(c) Grid.TextMatrix(0, c).Split(CChar(vbCr))(0)))
+        Assert.EndsWith("(deg. C)", Grid.TextMatrix(0, 2))
+        Assert.InRange(CDbl(Grid.TextMatrix(1, 2)), 59.516 - 0.01, 59.516 + 0.01)
+        Assert.Empty(Dialogs.Messages)
+    End Sub
+
+    ' The insulated pipe's T Fluid Inlet cell clicked, then pressed with the right button: the menu
+    ' offers Pipe Results Diagram..., which opens the pipe's results diagram.
+    <Fact>
+    Public Sub HeatTransferTableRightPressOffersThePipeResultsDiagram()
+        Dim Grid As RENVEVIAGrid = RunInsulatedPipe()
+        Dim Col As Integer = GraphOutputTests.ColumnOf(Grid, "T Fluid Inlet")
+        GraphOutputTests.ClickCell(Grid, 1, Col)
+        GraphOutputTests.ClickCell(Grid, 1, Col, MouseButtons.Right)
+        Assert.True(FORMOutput.mPipeHxResultsDiagram.Visible)
+        Dim Title As String = ""
+        Dialogs.Answer(Of ResultsDiagramForm)(Sub(f)
+                                                  Title = f.Text
+                                                  f.BTN_Close.PerformClick()
+                                              End Sub)
+        GetType(ToolStrip).GetMethod("OnItemClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(FORMOutput.mQuickGraphUnits, {New ToolStripItemClickedEventArgs(FORMOutput.mPipeHxResultsDiagram)})
+        Assert.Equal("Pipe Heat Transfer Results Diagram", Title)
+        Assert.Empty(Dialogs.Messages)
+    End Sub
+
+    ' The "..." button of the insulated pipe's cell in the Results Diagram column (column 1), begun
+    ' editing and clicked: the diagram's Outer Wall at the inlet is the wall's outside, 139.129 deg.
+    ' F, and insulation #1 is drawn around it (a third ring at each end) with its outside, 39.821
+    ' deg. F.
+    <Fact>
+    Public Sub HeatTransferResultsDiagramShowsTheWallsOutsideAndTheInsulation()
+        Dim Grid As RENVEVIAGrid = RunInsulatedPipe()
+        Assert.Equal("Results", Grid.TextMatrix(0, 1).Split(CChar(vbCr))(0))
+        Dim Inlet As New Dictionary(Of String, Double)
+        Dim Rings As Integer
+        Dialogs.Answer(Of ResultsDiagramForm)(Sub(f)
+                                                  Dim Texts = f.GoView1.Document.OfType(Of Northwoods.Go.GoText)().ToList()
+                                                  For Each Region As String In {"Outer Wall", "Insulation #1"}
+                                                      Dim Label = Texts.First(Function(t) t.Text = Region)
+                                                      Inlet(Region) = CDbl(Texts.First(Function(t) t.Top = Label.Top AndAlso t.Left < Label.Left).Text)
+                                                  Next
+                                                  Rings = f.GoView1.Document.OfType(Of Northwoods.Go.GoEllipse)().Count()
+                                                  f.BTN_Close.PerformClick()
+                                              End Sub)
+        Grid.StartEditing(1, 1)
+        GraphOutputTests.ClickCell(Grid, 1, 1, MouseButtons.Left, True)
+        Assert.Empty(Dialogs.Messages)
+        Assert.InRange(Inlet("Outer Wall"), 139.129 - 0.01, 139.129 + 0.01)
+        Assert.InRange(Inlet("Insulation #1"), 39.821 - 0.01, 39.821 + 0.01)
+        Assert.Equal(6, Rings)
+    End Sub
+
+    ' A time simulation of the two-pressure model (J1 falling from 20 psia at 0 s to 16 psia at 1
+    ' s, steps of 0.5 s; J2 14.7 psia), its junction transient table sorted by P Stag. In (J2's
+    ' rows first), then that column changed to kPa: each row shows its own junction and time,
+    ' J2 14.7 x 6.894757 = 101.35 kPa, J1 20, 18 and 16 psia = 137.90, 124.11 and 110.32 kPa.
+    <Fact>
+    Public Sub JunctionTransientUnitChangeAfterASortKeepsEachRowsJunction()
+        BuildTwoPressureModel(20, 68, 1000, 0.01)
+        With JctObj(JctIndexFromTag(1)).JPresKnown
+            .ClearAllTransientData(0)
+            .TransientData(0).AddXYData(0, 20, 1, 0, False)
+            .TransientData(0).AddXYData(1, 16, 1, 0, False)
+            .TransientData(0).YUnits(1) = "psia"
+        End With
+        XTSEnabled = True
+        TransientTests.SetTimes(0.5, 1)
+        FORMMDI.MNU_AnalysisRun()
+        FORMMDI.SetActiveForm(FORMOutput)
+        Dim Grid As RENVEVIAGrid = FORMOutput.GRD_JunctionTransient
+        FORMOutput.TAB_JunctionOutput.SelectedTab = CType(Grid.Parent, C1.Win.C1Command.C1DockingTabPage)
+        Dim Col As Integer = GraphOutputTests.ColumnOf(Grid, "P Stag. In")
+        GraphOutputTests.ClickCell(Grid, 1, Col)
+        FORMMenus.tb_Output_SortOutput.PerformClick()
+        Assert.StartsWith("2 (", Grid.TextMatrix(1, 0))
+        Dialogs.Answer(Of UnitChangeForm)(Sub(f)
+                                              f.LST_Units.SelectedIndex = f.LST_Units.FindStringExact("kPa")
+                                              f.BTN_OK.PerformClick()
+                                          End Sub)
+        GraphOutputTests.ClickCell(Grid, 0, Col)
+        GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Grid, {EventArgs.Empty})
+        Assert.Empty(Dialogs.Messages)
+        Dim Shown = Enumerable.Range(1, Grid.Rows - 1).ToDictionary(Function(r) Grid.TextMatrix(r, 0), Function(r) CDbl(Grid.TextMatrix(r, Col)))
+        For Each Row As Object() In {New Object() {"2 (0 seconds)", 101.35}, New Object() {"2 (1 seconds)", 101.35}, New Object() {"1 (0 seconds)", 137.9}, New Object() {"1 (0.5 seconds)", 124.11}, New Object() {"1 (1 seconds)", 110.32}}
+            Assert.InRange(Shown(CStr(Row(0))), CDbl(Row(1)) - 0.06, CDbl(Row(1)) + 0.06)
+        Next
+    End Sub
+
 End Class
