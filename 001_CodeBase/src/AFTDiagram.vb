@@ -291,8 +291,10 @@ Friend Class AFTDiagram
         Return b
     End Function
 
+    ' A box is empty until the first object is added (a straight pipe's box, of no height or
+    ' width, counts).
     Private Shared Sub Grow(ByRef r As RectangleF, ByVal Add As RectangleF)
-        r = If(r.IsEmpty, Add, RectangleF.Union(r, Add))
+        r = If(r = RectangleF.Empty, Add, RectangleF.Union(r, Add))
     End Sub
 
     ''' <summary>
@@ -324,7 +326,7 @@ Friend Class AFTDiagram
             SelPipes = Pipes
         End If
         Dim SelAll As RectangleF = SelJcts
-        If Not SelPipes.IsEmpty Then Grow(SelAll, SelPipes)
+        If SelPipes <> RectangleF.Empty Then Grow(SelAll, SelPipes)
         AFTBoundsAll = ToBounds(All)
         AFTBoundsSelectedAll = ToBounds(SelAll)
         RENVEVIABoundsSelectedJunctions = ToBounds(SelJcts)

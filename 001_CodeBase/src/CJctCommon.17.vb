@@ -112,7 +112,7 @@ Partial Friend Class CJctCommon
     ''' the name on a line below it when bit 2 is set. The colour and font follow the junction's own
     ''' settings or the workspace preferences; an undefined junction is coloured as such while
     ''' object status is shown. With UpdateLocation, a caption at its default place is aligned
-    ''' to the icon again.
+    ''' to the icon again, at the junction label location of the user options.
     ''' </summary>
     Public Sub UpdateJctLabel(Optional ByVal UpdateLocation As Boolean = True)
         Dim LabelStr As String
@@ -145,7 +145,7 @@ Partial Friend Class CJctCommon
 
         LabelText = LabelStr
 
-        If UpdateLocation And WSLabelDefaultLocation Then GoJunction.RENVEVIAAlignLabel(GoJunction.RENVEVIALabelAlign)
+        If UpdateLocation And WSLabelDefaultLocation Then UpdateObjectLabel(GoJunction)
     End Sub
 
     ''' <summary>

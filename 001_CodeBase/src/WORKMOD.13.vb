@@ -472,6 +472,10 @@ Partial Module WORKMOD
         End If
         ' Line color
         Vw.RENVEVIAGridLineColor = Settings.GridColor
+        ' Background (the current scenario's) and selection colors
+        Vw.BackColor = GetWorkspaceColor()
+        Vw.PrimarySelectionColor = Settings.SelectColor
+        Vw.SecondarySelectionColor = Settings.SelectColor
 
         ' Auto-scroll I think should be default Off for Version 2
         ' and not visible in the preferences

@@ -674,8 +674,10 @@ Partial Module WORKMOD
             End If
         Loop
         UpdateJctImages()
-        ' A property window ends the workspace's undo state, as a global edit does.
+        ' A property window ends the workspace's undo state, as a global edit does, and refreshes
+        ' the list of undefined objects.
         FORMWorkspace.UndoFlag = editEnum.EditNone
+        FORMWorkspace.UndefinedObjectsForm1.LoadListBoxes()
 
     End Sub
 

@@ -204,6 +204,10 @@ SkipUndoCheck:
                             If PipeSegmentTooSmall(PipeIndex) Or cancel = True Then
                                 SwitchAndDelPipe(PipeIndex, 0, True)
                             End If
+                            ' The new pipe joins the layers (once a model has them), with their
+                            ' defaults, and the list of undefined objects.
+                            If WorkspaceLayersDS.Layer.Count > 0 Then LayerAddOrRemoveItems(True)
+                            UndefinedObjectsForm1.LoadListBoxes()
                             UndoFlag = editEnum.EditNone
                         Case workspaceModeEnum.workspaceModeNone
                             CheckSelection()
@@ -670,6 +674,10 @@ SkipUndoCheck:
         If Not SupressVisualRefresh Then
             JctChangeEffect(ToJctIndex, True)
             SetModelStatus(False, False, True)
+            ' The new junction joins the layers (once a model has them), with their defaults, and
+            ' the list of undefined objects.
+            If WorkspaceLayersDS.Layer.Count > 0 Then LayerAddOrRemoveItems(True)
+            UndefinedObjectsForm1.LoadListBoxes()
         End If
         DiagramWS.Selection.Clear()
     End Sub

@@ -24,15 +24,7 @@ Public Class WorkspaceDisplayTests
         FORMMDI.MNU_FileNew()
         BuildTwoPressureModel()
         FORMMDI.MNU_AnalysisRun()
-        Dim Layers As Workspace_Layers_UC = FORMMDI.WorkspaceLayers
-        FORMMDI.DockLayer.DockManager1.ActivePanel = FORMMDI.DockLayer.DockPanel1
-        FORMMDIControls.tabTop.SelectedTabPage = FORMMDIControls.tbLayers
-        Dim Tree As DevExpress.XtraTreeList.TreeList = Layers.TreeList_Layer
-        Tree.FocusedNode = Tree.Nodes(1).Nodes(0) ' the row the click is on
-        Dim Cell As Drawing.Rectangle = Tree.ViewInfo.RowsInfo(Tree.FocusedNode).Cells.First(Function(c) c.Column Is Layers.cl_Options).Bounds
-        GetType(Control).GetMethod("OnMouseDown", Hidden).Invoke(Tree, New Object() {New MouseEventArgs(MouseButtons.Left, 1, Cell.X + Cell.Width \ 2, Cell.Y + Cell.Height \ 2, 0)})
-        Dim Setup As Workspace_Layers_Setup_Form = Layers.frmWorkspaceLayersSetup
-        Assert.True(Setup.Visible)
+        Dim Setup As Workspace_Layers_Setup_Form = BaseLayerOptions()
 
         Setup.UC_PipeJunctions.tb_PipesAll.PerformClick()
         AnswerColor(Drawing.Color.FromArgb(0, 160, 0))
@@ -106,6 +98,109 @@ Public Class WorkspaceDisplayTests
         Mouse(1, New Drawing.PointF(600, 500), New Drawing.PointF(600, 500))
         Assert.Equal(Drawing.Color.Gray.ToArgb(), Drawn(New Drawing.PointF(J2.X, (J2.Y + J3.Y) / 2)).ToArgb())
         Assert.Equal(Drawing.Color.White.ToArgb(), Drawn(New Drawing.PointF((J2.X + J3.X) / 2, (J2.Y + J3.Y) / 2)).ToArgb())
+    End Sub
+
+    ' The base layer's options, New Pipe Thickness 7 and New Junction Size 150 %, OK: a branch J3
+    ' then dropped from the toolbox is drawn 48 x 48, and a pipe drawn with the pipe tool from J2 to
+    ' J3 7 wide (32 x 32 and 3 until the layer panel's Reload Nodes).
+    <Fact>
+    Public Sub NewObjectsTakeTheLayerDefaults()
+        FORMMDI.MNU_FileNew()
+        BuildTwoPressureModel()
+        Dim Setup As Workspace_Layers_Setup_Form = BaseLayerOptions()
+        Setup.UC_PipeJunctions.tbr_PipeThicknessDefault.Value = 7
+        Setup.UC_PipeJunctions.tbr_JctSizeDefault.Value = JunctionSizesPct(150)
+        Setup.BTN_OK.PerformClick()
+        DropBranch(New Drawing.PointF(416, 316))
+        Assert.Equal(New Drawing.SizeF(48, 48), JctObj(3).GoJunction.Image.Size)
+        GetType(WorkspaceForm).GetMethod("ToolboxPipe_MouseDown", Hidden).Invoke(FORMWorkspace, New Object() {FORMWorkspace.ToolboxPipe, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)})
+        Mouse(1, JctCentre(2), New Drawing.PointF(JctCentre(2).X, 200), JctCentre(3))
+        Drawn(JctCentre(3)) ' the workspace drawn, with the new pipe's pen
+        Assert.Equal(7.0!, PipeObj(2).GoPipe.Pen.Width)
+    End Sub
+
+    ' Tools, User Options, Colors and Fonts: the base scenario's workspace background (255, 250,
+    ' 205), OK: the workspace is drawn on it (it stayed white).
+    <Fact>
+    Public Sub UserOptionsBackgroundIsDrawn()
+        ChooseWorkspaceColour("Workspace Background Base Scenario", Drawing.Color.FromArgb(255, 250, 205))
+        Assert.Equal(Drawing.Color.FromArgb(255, 250, 205).ToArgb(), Drawn(New Drawing.PointF(200, 200)).ToArgb())
+    End Sub
+
+    ' Tools, User Options, Colors and Fonts: Selected Items (0, 170, 0), OK: P1, clicked, is drawn
+    ' in it (it was drawn red).
+    <Fact>
+    Public Sub UserOptionsSelectionColourIsDrawn()
+        BuildTwoPressureModel()
+        ChooseWorkspaceColour("Selected Items", Drawing.Color.FromArgb(0, 170, 0))
+        Dim Middle As New Drawing.PointF((JctCentre(1).X + JctCentre(2).X) / 2, JctCentre(1).Y)
+        Mouse(1, Middle, Middle)
+        Assert.Equal(Drawing.Color.FromArgb(0, 170, 0).ToArgb(), Drawn(Middle).ToArgb())
+    End Sub
+
+    ' Tools, User Options, Junctions: label location Right, OK: a branch J1 dropped from the
+    ' toolbox has its label right of its icon, level with it, and keeps it there after its
+    ' window's OK (it stayed top centre).
+    <Fact>
+    Public Sub NewJunctionLabelTakesTheUserOptionsLocation()
+        Dialogs.Answer(Of UserOptionsForm)(Sub(f)
+                                                f.TVW_Options.SelectedNode = f.TVW_Options.Nodes.Find("WorkspaceJunctionsKey", True)(0)
+                                                f.PNL_UserOptionControlFrame.Controls.OfType(Of OptionsWkspJunctions)().First().OPT_LabelRight.Checked = True
+                                                f.BTN_OK.PerformClick()
+                                            End Sub)
+        WorkspaceScenarioTests.ClickCommand(FORMMenus.tb_Tools_Options)
+        DropBranch(New Drawing.PointF(416, 316))
+        Dim LabelRight As Action = Sub()
+                                       With JctObj(1).GoJunction
+                                           Assert.InRange(.RENVEVIALabel.Left - .Image.Right, 0, 8)
+                                           Assert.InRange(.RENVEVIALabel.Center.Y - .Image.Center.Y, -1, 1)
+                                       End With
+                                   End Sub
+        LabelRight()
+        Dim Opened As Boolean
+        Dialogs.Answer(Of BranchForm)(Sub(f)
+                                          Opened = True
+                                          f.BTN_OK.PerformClick()
+                                      End Sub)
+        Mouse(1, JctCentre(1), JctCentre(1))
+        Mouse(2, JctCentre(1), JctCentre(1))
+        Assert.True(Opened)
+        LabelRight()
+    End Sub
+
+    ' The base layer's options, opened by a click on its options cell on the layers tab.
+    Private Shared Function BaseLayerOptions() As Workspace_Layers_Setup_Form
+        Dim Layers As Workspace_Layers_UC = FORMMDI.WorkspaceLayers
+        FORMMDI.DockLayer.DockManager1.ActivePanel = FORMMDI.DockLayer.DockPanel1
+        FORMMDIControls.tabTop.SelectedTabPage = FORMMDIControls.tbLayers
+        Dim Tree As DevExpress.XtraTreeList.TreeList = Layers.TreeList_Layer
+        Tree.FocusedNode = Tree.Nodes(1).Nodes(0) ' the row the click is on
+        Dim Cell As Drawing.Rectangle = Tree.ViewInfo.RowsInfo(Tree.FocusedNode).Cells.First(Function(c) c.Column Is Layers.cl_Options).Bounds
+        GetType(Control).GetMethod("OnMouseDown", Hidden).Invoke(Tree, New Object() {New MouseEventArgs(MouseButtons.Left, 1, Cell.X + Cell.Width \ 2, Cell.Y + Cell.Height \ 2, 0)})
+        Assert.True(Layers.frmWorkspaceLayersSetup.Visible)
+        Return Layers.frmWorkspaceLayersSetup
+    End Function
+
+    ' A branch dragged from the toolbox and dropped on the workspace at a document point.
+    Private Shared Sub DropBranch(ByVal At As Drawing.PointF)
+        Dim Screen As Drawing.Point = FORMWorkspace.DiagramWS.PointToScreen(FORMWorkspace.DiagramWS.ConvertDocToView(At))
+        FORMWorkspace.vw_DragDrop(FORMWorkspace.DiagramWS, New DragEventArgs(New DataObject("System.Windows.Forms.ToolStripItem", FORMWorkspace.IMGToolbox01), 0, Screen.X, Screen.Y, DragDropEffects.Copy, DragDropEffects.Copy))
+    End Sub
+
+    ' Tools, User Options, Colors and Fonts: the row named Row double-clicked and given Colour in
+    ' the colour dialog, OK.
+    Private Shared Sub ChooseWorkspaceColour(ByVal Row As String, ByVal Colour As Drawing.Color)
+        Dialogs.Answer(Of UserOptionsForm)(Sub(f)
+                                                f.TVW_Options.SelectedNode = f.TVW_Options.Nodes.Find("WorkspaceColorFontKey", True)(0)
+                                                Dim Grid = f.PNL_UserOptionControlFrame.Controls.OfType(Of OptionsWkspColors)().First().GRD_ColorsDefined
+                                                Dim r As Integer = Enumerable.Range(1, Grid.Rows - 1).First(Function(i) Grid.TextMatrix(i, 0) = Row)
+                                                Dim y As Integer = Enumerable.Range(0, r).Sum(Function(i) Grid.RowHeight(i)) + Grid.RowHeight(r) \ 2
+                                                GetType(Control).GetMethod("OnMouseDown", Hidden).Invoke(Grid, New Object() {New MouseEventArgs(MouseButtons.Left, 1, Grid.ColWidth(0) \ 2, y, 0)})
+                                                AnswerColor(Colour)
+                                                GetType(Control).GetMethod("OnDoubleClick", Hidden).Invoke(Grid, New Object() {EventArgs.Empty})
+                                                f.BTN_OK.PerformClick()
+                                            End Sub)
+        WorkspaceScenarioTests.ClickCommand(FORMMenus.tb_Tools_Options)
     End Sub
 
     ' Chooses Colour in the next colour dialog, as the user does in it.

@@ -472,7 +472,7 @@ Public Class WorkspaceScenarioTests
     End Sub
 
     ''' <summary>A click on a menu command, as the main window's command holder passes it on.</summary>
-    Private Shared Sub ClickCommand(ByVal Command As C1.Win.C1Command.C1Command)
+    Friend Shared Sub ClickCommand(ByVal Command As C1.Win.C1Command.C1Command)
         GetType(MDI_Form).GetMethod("Command_Click", Hidden).Invoke(FORMMDI, New Object() {Command, New C1.Win.C1Command.ClickEventArgs(New C1.Win.C1Command.C1CommandLink(Command))})
     End Sub
 
@@ -765,6 +765,79 @@ Public Class WorkspaceScenarioTests
         FORMMDI.MNU_AnalysisRun()
         Assert.Equal("Pipes and Junctions Defined", Open)
         Assert.False(SolverConverged)
+    End Sub
+
+    ' J1 22 psia, P1 (120 ft, 0.09 ft) to a branch J2, P2 (80 ft, 0.07 ft) to J3 15.5 psia and P3
+    ' (60 ft, 0.05 ft) to J4 16.2 psia, air at 68 deg. F. P2 clicked, Edit, Copy and Edit, Paste:
+    ' the copy P4 stands off the icons, joined to no junction, and Analysis, Run shows the
+    ' checklist (P4 lay on P2, joined J2 and J3, and ran in parallel with it: P1 0.080271 lbm/s).
+    ' The copy deleted, the run gives P1 0.064491 lbm/s. Hand: isothermal flow in each pipe,
+    ' p1^2 - p2^2 = (mdot/A)^2 R T (f L/D + 2 ln(p1/p2)), f smooth Colebrook, R 287.05 J/kg K,
+    ' T 293.15 K, mu 1.8133E-5 Pa s (Sutherland), flows balanced at J2: 0.064492 lbm/s.
+    <Fact>
+    Public Sub PastedPipeAloneJoinsNoJunction()
+        Dim Api As New AFTAPI.AFTAPIService
+        Assert.Equal("", Api.AFTAPIAddJctByCoords(JunctionTypeEnum.PRESSURE_KNOWN, 1, 100, 100))
+        Assert.Equal("", Api.AFTAPIAddJctByCoords(JunctionTypeEnum.BRANCH, 2, 400, 100))
+        Assert.Equal("", Api.AFTAPIAddJctByCoords(JunctionTypeEnum.PRESSURE_KNOWN, 3, 700, 100))
+        Assert.Equal("", Api.AFTAPIAddJctByCoords(JunctionTypeEnum.PRESSURE_KNOWN, 4, 400, 300))
+        For Each j As Single() In {New Single() {1, 22}, New Single() {3, 15.5}, New Single() {4, 16.2}}
+            With JctObj(JctIndexFromTag(j(0))).JPresKnown
+                .Pressure = j(1) : .PressureUnits = "psia" : .Temperature = 68 : .TemperatureUnits = "deg. F"
+            End With
+        Next
+        For Each p As Single() In {New Single() {1, 1, 2, 120, 0.09}, New Single() {2, 2, 3, 80, 0.07}, New Single() {3, 2, 4, 60, 0.05}}
+            Assert.Equal("", Api.AFTAPIAddPipe(p(0), p(1), p(2)))
+            With PipeObj(PipeIndexFromTag(p(0)))
+                .LengthUnits = "feet" : .AddLengthSegment(p(3)) : .IDUnits = "feet" : .ID = p(4)
+            End With
+        Next
+        AutoConnectAll(False)
+        ReDim SystemData.ProjectFluid(1)
+        SystemData.ProjectFluid(1) = New CFluid With {.FluidName = "air"}
+        SystemData.NumberOfProjectFluids = 1
+        SolutionData.SolutionMethod = 7
+        SolutionData.IsothermalTemperatureUnits = "None"
+        Application.DoEvents()
+        Click(New Drawing.PointF((JctCentre(2).X + JctCentre(3).X) / 2, JctCentre(2).Y))
+        ClickCommand(FORMMenus.tb_Edit_Copy)
+        ClickCommand(FORMMenus.tb_Edit_Paste)
+        Assert.Equal({0, 0}, {PipeObj(4).UpstreamJctLabel, PipeObj(4).DownstreamJctLabel})
+        Assert.Equal({1, -2, -3}, JctPipes(2))
+        Dim Open As String = ""
+        Dialogs.Answer(Of CheckListForm)(Sub(f)
+                                             Open = String.Join(", ", f.CheckListUC_OnForm.Controls.Cast(Of Control).Where(Function(c) c.ForeColor = Drawing.Color.DarkRed).Select(Function(c) c.Text.Substring(3)))
+                                             f.BTN_Close.PerformClick()
+                                         End Sub)
+        FORMMDI.MNU_AnalysisRun()
+        Assert.Equal("Pipes and Junctions Defined", Open)
+        ClickCommand(FORMMenus.tb_Edit_Delete)
+        FORMMDI.MNU_AnalysisRun()
+        Assert.InRange(PipeResults(1).Mdot, 0.064492 * 0.999, 0.064492 * 1.001)
+    End Sub
+
+    ' View, List Undefined Objects on the two-pressure model with a branch J3 (400, 300): no pipe is
+    ' listed. A pipe P2 drawn with the pipe tool from J2 to J3 is listed at once, and leaves the
+    ' list when its window, opened by a double-click, takes 50 ft and 0.06 ft (OK); the list kept
+    ' what it showed until it was hidden and shown again.
+    <Fact>
+    Public Sub ListUndefinedObjectsFollowsNewAndDefinedPipes()
+        BuildTwoPressureModel()
+        Assert.Equal("", New AFTAPI.AFTAPIService().AFTAPIAddJctByCoords(JunctionTypeEnum.BRANCH, 3, 400, 300))
+        ClickCommand(FORMMenus.tb_View_ListUndefined)
+        Dim Pipes As ListBox = FORMWorkspace.UndefinedObjectsForm1.LST_Pipes
+        Assert.Empty(Pipes.Items)
+        GetType(WorkspaceForm).GetMethod("ToolboxPipe_MouseDown", Hidden).Invoke(FORMWorkspace, New Object() {FORMWorkspace.ToolboxPipe, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)})
+        Drag(JctCentre(2), JctCentre(3))
+        Assert.Equal({"P2 (Pipe)"}, Pipes.Items.Cast(Of String)())
+        Dialogs.Answer(Of PipeForm)(Sub(f)
+                                        f.TXT_Length.Text = "50"
+                                        f.TXT_InnerDiameter.Text = "0.06"
+                                        f.BTN_OK.PerformClick()
+                                    End Sub)
+        DoubleClick(New Drawing.PointF(JctCentre(2).X, (JctCentre(2).Y + JctCentre(3).Y) / 2))
+        Assert.Equal(50.0!, PipeObj(2).LengthTotal)
+        Assert.Empty(Pipes.Items)
     End Sub
 
 End Class
