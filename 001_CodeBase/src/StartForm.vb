@@ -361,6 +361,9 @@ Friend Class StartForm
             If GeneralDebugFlag = gendebugEnum.gendebugStatup Then WriteDebugLineToFile("Calling InitializeProjectObjects", 0)
             Call InitializeProjectObjects()
 
+            ' load up workspace layers
+            FORMMDI.WorkspaceLayers.LoadNodes()
+
             If GeneralDebugFlag = gendebugEnum.gendebugStatup Then WriteDebugLineToFile("Calling SetupNewProject", 0)
             Call SetupNewProject()
 

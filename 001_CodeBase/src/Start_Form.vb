@@ -659,9 +659,6 @@ Friend Class Start_Form
                 End If
                 InitializeProjectObjects()
 
-                ' load up workspace layers
-                FORMMDI.WorkspaceLayers.LoadNodes()
-
 
                 'Note code below is for setting up a new project.  
                 'Could put in a separate routine (e.g., reset project).

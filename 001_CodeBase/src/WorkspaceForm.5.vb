@@ -204,9 +204,9 @@ SkipUndoCheck:
                             If PipeSegmentTooSmall(PipeIndex) Or cancel = True Then
                                 SwitchAndDelPipe(PipeIndex, 0, True)
                             End If
-                            ' The new pipe joins the layers (once a model has them), with their
-                            ' defaults, and the list of undefined objects.
-                            If WorkspaceLayersDS.Layer.Count > 0 Then LayerAddOrRemoveItems(True)
+                            ' The new pipe joins the layers, with their defaults, and the list of
+                            ' undefined objects.
+                            LayerAddOrRemoveItems(True)
                             UndefinedObjectsForm1.LoadListBoxes()
                             UndoFlag = editEnum.EditNone
                         Case workspaceModeEnum.workspaceModeNone
@@ -674,9 +674,9 @@ SkipUndoCheck:
         If Not SupressVisualRefresh Then
             JctChangeEffect(ToJctIndex, True)
             SetModelStatus(False, False, True)
-            ' The new junction joins the layers (once a model has them), with their defaults, and
-            ' the list of undefined objects.
-            If WorkspaceLayersDS.Layer.Count > 0 Then LayerAddOrRemoveItems(True)
+            ' The new junction joins the layers, with their defaults, and the list of undefined
+            ' objects.
+            LayerAddOrRemoveItems(True)
             UndefinedObjectsForm1.LoadListBoxes()
         End If
         DiagramWS.Selection.Clear()

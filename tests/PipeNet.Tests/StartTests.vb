@@ -101,6 +101,7 @@ Public Class StartTests
 
             ReadApplicationInitializationFile()
             InitializeProjectObjects()
+            FORMMDI.WorkspaceLayers.LoadNodes()
             SetupNewProject()
             XTSTotkenState = copyproStateEnum.copyproStateUnknown
             GSCTotkenState = copyproStateEnum.copyproStateUnknown

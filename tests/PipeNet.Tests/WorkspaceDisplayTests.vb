@@ -100,12 +100,12 @@ Public Class WorkspaceDisplayTests
         Assert.Equal(Drawing.Color.White.ToArgb(), Drawn(New Drawing.PointF((J2.X + J3.X) / 2, (J2.Y + J3.Y) / 2)).ToArgb())
     End Sub
 
-    ' The base layer's options, New Pipe Thickness 7 and New Junction Size 150 %, OK: a branch J3
-    ' then dropped from the toolbox is drawn 48 x 48, and a pipe drawn with the pipe tool from J2 to
-    ' J3 7 wide (32 x 32 and 3 until the layer panel's Reload Nodes).
+    ' From the start, with no File, New: the base layer's options, New Pipe Thickness 7 and New
+    ' Junction Size 150 %, OK: a branch J3 then dropped from the toolbox is drawn 48 x 48, and a pipe
+    ' drawn with the pipe tool from J2 toward J3 7 wide (32 x 32 and 3 until the layer panel's Reload
+    ' Nodes; the start gave no base layer).
     <Fact>
     Public Sub NewObjectsTakeTheLayerDefaults()
-        FORMMDI.MNU_FileNew()
         BuildTwoPressureModel()
         Dim Setup As Workspace_Layers_Setup_Form = BaseLayerOptions()
         Setup.UC_PipeJunctions.tbr_PipeThicknessDefault.Value = 7
