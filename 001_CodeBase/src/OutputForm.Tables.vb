@@ -18,6 +18,7 @@ Partial Friend Class OutputForm
     Friend Sub SetUpJunctionTables()
         mvarGridTagPipe = "Pipe Output"
         mvarGridTagJct = "Junction Output"
+        mvarGridTagPipeHeatTransfer = "Pipe Heat Transfer"
         GRD_PipeOutput.Tag = GridTagPipe
         If GRDLST_JunctionOutput.Count > 0 Then Exit Sub
         For JctType As Integer = 0 To mvarGridTagJctAll.GetUpperBound(0)
@@ -117,12 +118,15 @@ Partial Friend Class OutputForm
                 End If
                 If (COMPDATA.JctTransOutputParams(COMPDATA.OutputData.DisplayOrderJctTrans(SortCol).ParamID).TextOnlyOutput) = True Then TextOnly = True
             Case GridTagPipeHeatTransfer
+                ' Behind the results diagram column (column 1 while ShowResultsDiagCol is 1), which
+                ' holds no parameter and sorts as empty numbers, leaving the rows in their order.
+                If SortCol <= COMPDATA.OutputData.ShowResultsDiagCol Then Exit Select
                 If (GridData.Rows > 100) Then
-                    WorkingFormDialog.LBL_Info.Text = "Sorting Pipe Heat Transfer Table by " & COMPDATA.PipeHTOutputParams(COMPDATA.OutputData.DisplayOrderPipeHT(SortCol).ParamID).HeaderNoUnits
+                    WorkingFormDialog.LBL_Info.Text = "Sorting Pipe Heat Transfer Table by " & COMPDATA.PipeHTOutputParams(COMPDATA.OutputData.DisplayOrderPipeHT(SortCol - COMPDATA.OutputData.ShowResultsDiagCol).ParamID).HeaderNoUnits
                     WorkingFormDialog.Show()
                     WorkingFormDialog.Refresh()
                 End If
-                If (COMPDATA.PipeHTOutputParams(COMPDATA.OutputData.DisplayOrderPipeHT(SortCol).ParamID).TextOnlyOutput) = True Then TextOnly = True
+                If (COMPDATA.PipeHTOutputParams(COMPDATA.OutputData.DisplayOrderPipeHT(SortCol - COMPDATA.OutputData.ShowResultsDiagCol).ParamID).TextOnlyOutput) = True Then TextOnly = True
             Case GridTagForceSummary
                 If (GridData.Rows > 100) Then
                     WorkingFormDialog.LBL_Info.Text = "Sorting Force Summary Table by " & COMPDATA.ForceSumOutputParams(COMPDATA.OutputData.DisplayOrderForceSum(SortCol).ParamID).HeaderNoUnits
@@ -170,12 +174,14 @@ Partial Friend Class OutputForm
                 End If
                 If (COMPDATA.JctOutputParams(COMPDATA.OutputData.DisplayOrderJct(SortCol).ParamID).TextOnlyOutput) = True Then TextOnly = True
             Case "Pump Summary" 'Pump Output
+                ' Behind its results diagram column, as the heat transfer table.
+                If SortCol <= COMPDATA.OutputData.ShowResultsDiagCol Then Exit Select
                 If (GridData.Rows > 100) Then
-                    WorkingFormDialog.LBL_Info.Text = "Sorting Pump Summary Table by " & COMPDATA.PumpSumOutputParams(COMPDATA.OutputData.DisplayOrderPumpSum(SortCol).ParamID).HeaderNoUnits
+                    WorkingFormDialog.LBL_Info.Text = "Sorting Pump Summary Table by " & COMPDATA.PumpSumOutputParams(COMPDATA.OutputData.DisplayOrderPumpSum(SortCol - COMPDATA.OutputData.ShowResultsDiagCol).ParamID).HeaderNoUnits
                     WorkingFormDialog.Show()
                     WorkingFormDialog.Refresh()
                 End If
-                If (COMPDATA.PumpSumOutputParams(COMPDATA.OutputData.DisplayOrderPumpSum(SortCol).ParamID).TextOnlyOutput) = True Then TextOnly = True
+                If (COMPDATA.PumpSumOutputParams(COMPDATA.OutputData.DisplayOrderPumpSum(SortCol - COMPDATA.OutputData.ShowResultsDiagCol).ParamID).TextOnlyOutput) = True Then TextOnly = True
             Case "Valve Summary" 'Valve Output
                 If (GridData.Rows > 100) Then
                     WorkingFormDialog.LBL_Info.Text = "Sorting Valve Summary Table by " & COMPDATA.ValveSumOutputParams(COMPDATA.OutputData.DisplayOrderValveSum(SortCol).ParamID).HeaderNoUnits

@@ -909,4 +909,67 @@ Public Class OutputSummaryTests
         Next
     End Sub
 
+    ''' <summary>Grid's page brought to the front and its column Col scrolled to, pressed in row Row with Button.</summary>
+    Private Shared Sub PressCell(ByVal Grid As RENVEVIAGrid, ByVal Row As Integer, ByVal Col As Integer, Optional ByVal Button As MouseButtons = MouseButtons.Left)
+        CType(Grid.Parent.Parent, C1.Win.C1Command.C1DockingTab).SelectedTab = CType(Grid.Parent, C1.Win.C1Command.C1DockingTabPage)
+        Grid.LeftCol = Col
+        GraphOutputTests.ClickCell(Grid, Row, Col, Button)
+    End Sub
+
+    ' Air at 150 deg. F from 42 psia (J1) through compressors B (J2, a fixed rise of 4 psid) and A
+    ' (J3, 5 psid) to 46 psia (J4); pipes 1 to 3 ("Pipe 3" to "Pipe 1", 250, 100 and 100 ft of 0.1
+    ' ft) with the insulated pipe's convective heat transfer, run. A right press on the Heat
+    ' Transfer table's T Fluid Outlet, Change Units..., deg. C: each row shows its (T - 32) / 1.8.
+    ' Sort Table By on each column of that table and of the compressor summary, the results diagram
+    ' column (empty: the rows stay), Name and the last included: each row keeps its cells and the
+    ' column reads in ascending order (numbers by value, text A to Z).
+    <Fact>
+    Public Sub ChangeUnitsAndSortBehindAResultsDiagramColumn()
+        BuildLine({JunctionTypeEnum.PRESSURE_KNOWN, JunctionTypeEnum.PUMP, JunctionTypeEnum.PUMP, JunctionTypeEnum.PRESSURE_KNOWN}, {250, 100, 100}, 0.1)
+        JctObj(JctIndexFromTag(1)).JPresKnown.Pressure = 42 : JctObj(JctIndexFromTag(1)).JPresKnown.Temperature = 150
+        JctObj(JctIndexFromTag(4)).JPresKnown.Pressure = 46
+        For T As Integer = 2 To 3
+            With JctObj(JctIndexFromTag(T))
+                .Name = If(T = 2, "B", "A")
+                .JPump.PumpType = 4 : .JPump.DesignFlowHead = T + 2 : .JPump.DesignFlowHeadUnits = "psid"
+                .JPump.ThermalEffType = 2 : .JPump.NominalEfficiencyUnits = "Percent" : .JPump.NominalEfficiency = 80
+            End With
+        Next
+        For p As Integer = 1 To 3
+            PipeObj(PipeIndexFromTag(p)).Name = "Pipe " & (4 - p)
+            Dialogs.Answer(Of PipeForm)(Sub(f) SolverTests.SetConvectiveGrid(f, {"5", "26", "0.15", "0.03", "1.5", "3"}))
+            FORMWorkspace.WorkspacePipeIndex = PipeIndexFromTag(p)
+            OpenSpecWindow()
+        Next
+        ModelDefined()
+        SolverTests.RunBy(Function(f) f.OPT_SolutionMethod_LengthMachLimits)
+        FORMMDI.SetActiveForm(FORMOutput)
+        Dim Grid As RENVEVIAGrid = FORMOutput.GRD_PipeHeatTransfer
+        Dim Col As Integer = GraphOutputTests.ColumnOf(Grid, "T Fluid Outlet")
+        Dim DegF As Double() = Enumerable.Range(1, Grid.Rows - 1).Select(Function(r) CDbl(Grid.TextMatrix(r, Col))).ToArray()
+        Dialogs.Answer(Of UnitChangeForm)(Sub(f)
+                                              f.LST_Units.SelectedIndex = f.LST_Units.FindStringExact("deg. C")
+                                              f.BTN_OK.PerformClick()
+                                          End Sub)
+        PressCell(Grid, 1, Col, MouseButtons.Right)
+        GetType(ToolStrip).GetMethod("OnItemClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(FORMOutput.mQuickGraphUnits, {New ToolStripItemClickedEventArgs(FORMOutput.mChangeUnits)})
+        Assert.EndsWith("(deg. C)", Grid.TextMatrix(0, Col))
+        For r As Integer = 1 To Grid.Rows - 1
+            Assert.InRange(CDbl(Grid.TextMatrix(r, Col)), (DegF(r - 1) - 32) / 1.8 - 0.01, (DegF(r - 1) - 32) / 1.8 + 0.01)
+        Next
+        For Each Table As RENVEVIAGrid In {Grid, FORMOutput.GRDLST_Summary(OutputForm.summarygridEnum.summarygridPump)}
+            Dim RowText = Function(r As Integer) String.Join("|", Enumerable.Range(0, Table.Cols).Select(Function(c) Table.TextMatrix(r, c))) & "|" & CStr(Table.RowData(r))
+            For c As Integer = 1 To Table.Cols - 1
+                Dim Rows As List(Of String) = Enumerable.Range(1, Table.Rows - 1).Select(RowText).ToList()
+                PressCell(Table, 1, c)
+                FORMMenus.tb_Output_SortOutput.PerformClick()
+                Assert.Equal(Rows.OrderBy(Function(t) t), Enumerable.Range(1, Table.Rows - 1).Select(RowText).OrderBy(Function(t) t))
+                Dim Cells As String() = Enumerable.Range(1, Table.Rows - 1).Select(Function(r) Table.TextMatrix(r, c)).ToArray()
+                Dim Number As Double
+                Assert.Equal(If(Cells.All(Function(t) Double.TryParse(t, Number)), Cells.OrderBy(Function(t) CDbl(t)), Cells.OrderBy(Function(t) t, StringComparer.Ordinal)), Cells)
+            Next
+        Next
+        Assert.Empty(Dialogs.Messages)
+    End Sub
+
 End Class
