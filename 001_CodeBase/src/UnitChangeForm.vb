@@ -452,15 +452,9 @@ End Sub
 
             With FORMOutput.GRDLST_Summary(Me.SummaryGridIndex)
                 For nIndex1 = 1 To iFinalIndex1
-                    If nSummaryType = 0 Then
-                        nColIndex = nIndex1
-                    Else
-                        ' Transient summary rows are grouped by object, one row per saved time.
-                        ' Object n at step t lands on row (n - 1) * nSummaryType + 1 + t \
-                        ' Frequency. With TotalTimeSteps 100 and Frequency 10 there are 11 rows
-                        ' per object, and object 2 at step 30 goes to row 1 * 11 + 1 + 3 = 15.
-                        nColIndex = (nIndex1 - 1) * nSummaryType + 1 + mnRowData \ COMPDATA.TransientControl.Frequency
-                    End If
+                    ' The row whose RowData is this junction and, in a transient summary, whose time
+                    ' is this step, as the table writes them: after a sort the rows are in another order.
+                    nColIndex = Enumerable.Range(1, .Rows - 1).First(Function(r) Val(CStr(.RowData(r))) = nPointer(nIndex1) AndAlso (nSummaryType = 0 OrElse .TextMatrix(r, 0) = FORMOutput.CurrentTimeText(mnRowData)))
                     If OutputsToGet(nIndex1) > GetSpecialOutputFlags(0, True) Then
                         sItemString = FormattedNumber(OutputsToGet(nIndex1), mnOutputMin, mnOutputMax, COMPDATA.OutputData.Digits)
                     Else
@@ -718,11 +712,9 @@ End Sub
                     nObj = PipeIndexFromRow(i)
                     If PipeObj(nObj).ShowInOutput Then
                         rowIndex = rowIndex + 1
-                        ' Rows are grouped by pipe. The rowIndex-th shown pipe at step t lands on
-                        ' row (rowIndex - 1) * nTimeStepCount + 1 + t \ Frequency. With Frequency
-                        ' 10 and 11 rows per pipe, the third shown pipe at step 50 is row 2 * 11 +
-                        ' 1 + 5 = 28.
-                        mnRowData = (rowIndex - 1) * nTimeStepCount + 1 + t \ COMPDATA.TransientControl.Frequency
+                        ' The row whose RowData is this pipe and whose label is this time, as the
+                        ' table writes it: after a sort the rows are in another order.
+                        mnRowData = Enumerable.Range(1, .Rows - 1).First(Function(r) Val(CStr(.RowData(r))) = nObj AndAlso .TextMatrix(r, 0) = ToSTR(PipeObj(nObj).Number) & " (" & FORMOutput.CurrentTimeText(t, True) & ")")
 
                         If paramId = 89 Then
                             sTempFormatStr = "0." & New String("0"c, COMPDATA.OutputData.Digits - 1) & "E+00"

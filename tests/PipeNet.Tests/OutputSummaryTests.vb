@@ -972,4 +972,46 @@ Public Class OutputSummaryTests
         Assert.Empty(Dialogs.Messages)
     End Sub
 
+    ' A time simulation of J1 falling from 20 psia at 0 s to 16 psia at 1 s (steps of 0.5 s) through
+    ' valves J2 (Cv 25) and J3 (Cv 5) to 14.7 psia (J4), pipes of 500, 300 and 300 ft of 0.05 ft.
+    ' The pipe transient table, the valve summary and the valve transient summary, each sorted by P
+    ' Static In, then that column changed to kPa: each row (its object and time) shows its own value
+    ' before the change x 6.894757.
+    <Fact>
+    Public Sub UnitChangeAfterASortKeepsEachRowsObjectInThePipeTransientTableAndTheSummaries()
+        BuildLine({JunctionTypeEnum.PRESSURE_KNOWN, JunctionTypeEnum.VALVE, JunctionTypeEnum.VALVE, JunctionTypeEnum.PRESSURE_KNOWN}, {500, 300, 300}, 0.05)
+        JctObj(JctIndexFromTag(4)).JPresKnown.Pressure = 14.7
+        JctObj(JctIndexFromTag(2)).JValve.LossType = 0 : JctObj(JctIndexFromTag(2)).JValve.LossValueUser = 25
+        JctObj(JctIndexFromTag(3)).JValve.LossType = 0 : JctObj(JctIndexFromTag(3)).JValve.LossValueUser = 5
+        With JctObj(JctIndexFromTag(1)).JPresKnown
+            .ClearAllTransientData(0)
+            .TransientData(0).AddXYData(0, 20, 1, 0, False)
+            .TransientData(0).AddXYData(1, 16, 1, 0, False)
+            .TransientData(0).YUnits(1) = "psia"
+        End With
+        ModelDefined()
+        XTSEnabled = True
+        TransientTests.SetTimes(0.5, 1)
+        FORMMDI.MNU_AnalysisRun()
+        FORMMDI.SetActiveForm(FORMOutput)
+        For Each Grid As RENVEVIAGrid In {FORMOutput.GRD_TransientPipeOutput, FORMOutput.GRDLST_Summary(OutputForm.summarygridEnum.summarygridValve), FORMOutput.GRDLST_Summary(OutputForm.summarygridEnum.summarygridValveTrans)}
+            Dim Col As Integer = GraphOutputTests.ColumnOf(Grid, "P Static In")
+            PressCell(Grid, 1, Col)
+            FORMMenus.tb_Output_SortOutput.PerformClick()
+            Dim Psia = Enumerable.Range(1, Grid.Rows - 1).ToDictionary(Function(r) Grid.TextMatrix(r, 0) & "|" & CStr(Grid.RowData(r)), Function(r) CDbl(Grid.TextMatrix(r, Col)))
+            Dialogs.Answer(Of UnitChangeForm)(Sub(f)
+                                                  f.LST_Units.SelectedIndex = f.LST_Units.FindStringExact("kPa")
+                                                  f.BTN_OK.PerformClick()
+                                              End Sub)
+            PressCell(Grid, 0, Col)
+            GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Grid, {EventArgs.Empty})
+            Assert.EndsWith("(kPa)", Grid.TextMatrix(0, Col))
+            For r As Integer = 1 To Grid.Rows - 1
+                Dim Hand As Double = Psia(Grid.TextMatrix(r, 0) & "|" & CStr(Grid.RowData(r))) * 6.894757
+                Assert.InRange(CDbl(Grid.TextMatrix(r, Col)), Hand - 0.06, Hand + 0.06)
+            Next
+        Next
+        Assert.Empty(Dialogs.Messages)
+    End Sub
+
 End Class
