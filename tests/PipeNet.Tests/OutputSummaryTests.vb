@@ -909,4 +909,109 @@ Public Class OutputSummaryTests
         Next
     End Sub
 
+    ''' <summary>Grid's page brought to the front and its column Col scrolled to, pressed in row Row with Button.</summary>
+    Private Shared Sub PressCell(ByVal Grid As RENVEVIAGrid, ByVal Row As Integer, ByVal Col As Integer, Optional ByVal Button As MouseButtons = MouseButtons.Left)
+        CType(Grid.Parent.Parent, C1.Win.C1Command.C1DockingTab).SelectedTab = CType(Grid.Parent, C1.Win.C1Command.C1DockingTabPage)
+        Grid.LeftCol = Col
+        GraphOutputTests.ClickCell(Grid, Row, Col, Button)
+    End Sub
+
+    ' Air at 150 deg. F from 42 psia (J1) through compressors B (J2, a fixed rise of 4 psid) and A
+    ' (J3, 5 psid) to 46 psia (J4); pipes 1 to 3 ("Pipe 3" to "Pipe 1", 250, 100 and 100 ft of 0.1
+    ' ft) with the insulated pipe's convective heat transfer, run. A right press on the Heat
+    ' Transfer table's T Fluid Outlet, Change Units..., deg. C: each row shows its (T - 32) / 1.8.
+    ' Sort Table By on each column of that table and of the compressor summary, the results diagram
+    ' column (empty: the rows stay), Name and the last included: each row keeps its cells and the
+    ' column reads in ascending order (numbers by value, text A to Z).
+    <Fact>
+    Public Sub ChangeUnitsAndSortBehindAResultsDiagramColumn()
+        BuildLine({JunctionTypeEnum.PRESSURE_KNOWN, JunctionTypeEnum.PUMP, JunctionTypeEnum.PUMP, JunctionTypeEnum.PRESSURE_KNOWN}, {250, 100, 100}, 0.1)
+        JctObj(JctIndexFromTag(1)).JPresKnown.Pressure = 42 : JctObj(JctIndexFromTag(1)).JPresKnown.Temperature = 150
+        JctObj(JctIndexFromTag(4)).JPresKnown.Pressure = 46
+        For T As Integer = 2 To 3
+            With JctObj(JctIndexFromTag(T))
+                .Name = If(T = 2, "B", "A")
+                .JPump.PumpType = 4 : .JPump.DesignFlowHead = T + 2 : .JPump.DesignFlowHeadUnits = "psid"
+                .JPump.ThermalEffType = 2 : .JPump.NominalEfficiencyUnits = "Percent" : .JPump.NominalEfficiency = 80
+            End With
+        Next
+        For p As Integer = 1 To 3
+            PipeObj(PipeIndexFromTag(p)).Name = "Pipe " & (4 - p)
+            Dialogs.Answer(Of PipeForm)(Sub(f) SolverTests.SetConvectiveGrid(f, {"5", "26", "0.15", "0.03", "1.5", "3"}))
+            FORMWorkspace.WorkspacePipeIndex = PipeIndexFromTag(p)
+            OpenSpecWindow()
+        Next
+        ModelDefined()
+        SolverTests.RunBy(Function(f) f.OPT_SolutionMethod_LengthMachLimits)
+        FORMMDI.SetActiveForm(FORMOutput)
+        Dim Grid As RENVEVIAGrid = FORMOutput.GRD_PipeHeatTransfer
+        Dim Col As Integer = GraphOutputTests.ColumnOf(Grid, "T Fluid Outlet")
+        Dim DegF As Double() = Enumerable.Range(1, Grid.Rows - 1).Select(Function(r) CDbl(Grid.TextMatrix(r, Col))).ToArray()
+        Dialogs.Answer(Of UnitChangeForm)(Sub(f)
+                                              f.LST_Units.SelectedIndex = f.LST_Units.FindStringExact("deg. C")
+                                              f.BTN_OK.PerformClick()
+                                          End Sub)
+        PressCell(Grid, 1, Col, MouseButtons.Right)
+        GetType(ToolStrip).GetMethod("OnItemClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(FORMOutput.mQuickGraphUnits, {New ToolStripItemClickedEventArgs(FORMOutput.mChangeUnits)})
+        Assert.EndsWith("(deg. C)", Grid.TextMatrix(0, Col))
+        For r As Integer = 1 To Grid.Rows - 1
+            Assert.InRange(CDbl(Grid.TextMatrix(r, Col)), (DegF(r - 1) - 32) / 1.8 - 0.01, (DegF(r - 1) - 32) / 1.8 + 0.01)
+        Next
+        For Each Table As RENVEVIAGrid In {Grid, FORMOutput.GRDLST_Summary(OutputForm.summarygridEnum.summarygridPump)}
+            Dim RowText = Function(r As Integer) String.Join("|", Enumerable.Range(0, Table.Cols).Select(Function(c) Table.TextMatrix(r, c))) & "|" & CStr(Table.RowData(r))
+            For c As Integer = 1 To Table.Cols - 1
+                Dim Rows As List(Of String) = Enumerable.Range(1, Table.Rows - 1).Select(RowText).ToList()
+                PressCell(Table, 1, c)
+                FORMMenus.tb_Output_SortOutput.PerformClick()
+                Assert.Equal(Rows.OrderBy(Function(t) t), Enumerable.Range(1, Table.Rows - 1).Select(RowText).OrderBy(Function(t) t))
+                Dim Cells As String() = Enumerable.Range(1, Table.Rows - 1).Select(Function(r) Table.TextMatrix(r, c)).ToArray()
+                Dim Number As Double
+                Assert.Equal(If(Cells.All(Function(t) Double.TryParse(t, Number)), Cells.OrderBy(Function(t) CDbl(t)), Cells.OrderBy(Function(t) t, StringComparer.Ordinal)), Cells)
+            Next
+        Next
+        Assert.Empty(Dialogs.Messages)
+    End Sub
+
+    ' A time simulation of J1 falling from 20 psia at 0 s to 16 psia at 1 s (steps of 0.5 s) through
+    ' valves J2 (Cv 25) and J3 (Cv 5) to 14.7 psia (J4), pipes of 500, 300 and 300 ft of 0.05 ft.
+    ' The pipe transient table, the valve summary and the valve transient summary, each sorted by P
+    ' Static In, then that column changed to kPa: each row (its object and time) shows its own value
+    ' before the change x 6.894757.
+    <Fact>
+    Public Sub UnitChangeAfterASortKeepsEachRowsObjectInThePipeTransientTableAndTheSummaries()
+        BuildLine({JunctionTypeEnum.PRESSURE_KNOWN, JunctionTypeEnum.VALVE, JunctionTypeEnum.VALVE, JunctionTypeEnum.PRESSURE_KNOWN}, {500, 300, 300}, 0.05)
+        JctObj(JctIndexFromTag(4)).JPresKnown.Pressure = 14.7
+        JctObj(JctIndexFromTag(2)).JValve.LossType = 0 : JctObj(JctIndexFromTag(2)).JValve.LossValueUser = 25
+        JctObj(JctIndexFromTag(3)).JValve.LossType = 0 : JctObj(JctIndexFromTag(3)).JValve.LossValueUser = 5
+        With JctObj(JctIndexFromTag(1)).JPresKnown
+            .ClearAllTransientData(0)
+            .TransientData(0).AddXYData(0, 20, 1, 0, False)
+            .TransientData(0).AddXYData(1, 16, 1, 0, False)
+            .TransientData(0).YUnits(1) = "psia"
+        End With
+        ModelDefined()
+        XTSEnabled = True
+        TransientTests.SetTimes(0.5, 1)
+        FORMMDI.MNU_AnalysisRun()
+        FORMMDI.SetActiveForm(FORMOutput)
+        For Each Grid As RENVEVIAGrid In {FORMOutput.GRD_TransientPipeOutput, FORMOutput.GRDLST_Summary(OutputForm.summarygridEnum.summarygridValve), FORMOutput.GRDLST_Summary(OutputForm.summarygridEnum.summarygridValveTrans)}
+            Dim Col As Integer = GraphOutputTests.ColumnOf(Grid, "P Static In")
+            PressCell(Grid, 1, Col)
+            FORMMenus.tb_Output_SortOutput.PerformClick()
+            Dim Psia = Enumerable.Range(1, Grid.Rows - 1).ToDictionary(Function(r) Grid.TextMatrix(r, 0) & "|" & CStr(Grid.RowData(r)), Function(r) CDbl(Grid.TextMatrix(r, Col)))
+            Dialogs.Answer(Of UnitChangeForm)(Sub(f)
+                                                  f.LST_Units.SelectedIndex = f.LST_Units.FindStringExact("kPa")
+                                                  f.BTN_OK.PerformClick()
+                                              End Sub)
+            PressCell(Grid, 0, Col)
+            GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Grid, {EventArgs.Empty})
+            Assert.EndsWith("(kPa)", Grid.TextMatrix(0, Col))
+            For r As Integer = 1 To Grid.Rows - 1
+                Dim Hand As Double = Psia(Grid.TextMatrix(r, 0) & "|" & CStr(Grid.RowData(r))) * 6.894757
+                Assert.InRange(CDbl(Grid.TextMatrix(r, Col)), Hand - 0.06, Hand + 0.06)
+            Next
+        Next
+        Assert.Empty(Dialogs.Messages)
+    End Sub
+
 End Class
