@@ -288,10 +288,8 @@ Partial Friend Class CurveFitConfigurationForm
                 gridwithincr = GetNumTableCurves(colDataTypeEnum.colDataTypeDensityTable)
                 For tempColumn = 0 To 9
                     If tempColumn < gridwithincr Then
-                        ' Density groups continue straight after the last enthalpy group. For
-                        ' example, if enthalpy starts at group 6 with 3 curves (6, 7, 8), two
-                        ' density curves get groups 9 and 10.
-                        ColYRawDataIndex(FirstDensityCol + tempColumn) = ColYRawDataIndex(FirstEnthalpyCol + tempnumychannel - 1) + tempColumn + 1
+                        ' Density groups follow the ten enthalpy groups, as the fluid reads them.
+                        ColYRawDataIndex(FirstDensityCol + tempColumn) = mvarFluidObj.GetDensityTableRawDataFirstCol() + tempColumn
                     Else
                         ColYRawDataIndex(FirstDensityCol + tempColumn) = 0
                     End If
@@ -300,14 +298,13 @@ Partial Friend Class CurveFitConfigurationForm
                 If Not RawDataObj Is Nothing Then
                     With RawDataObj
                         .ClearAllXYData()
-                        ' Five groups plus one per table curve. With 3 enthalpy and 2 density
-                        ' curves this gives 10 groups.
-                        .ResetNumYGroups(5 + tempnumychannel + gridwithincr)
+                        ' Up to the last density group. With 2 density curves this gives 20 groups.
+                        .ResetNumYGroups(mvarFluidObj.GetDensityTableRawDataFirstCol() - 1 + gridwithincr)
 
                         Call TransferUnitsToRawDataObj()
 
                         With GRD_Data
-                            ReDim tempsortarray(GRD_Data.Cols)
+                            ReDim tempsortarray(RawDataObj.NumYGroups)
                             For tempRow = FirstDataRowOffset + 1 To .Rows - 1
                                 If Len(.TextMatrix(tempRow, 1)) > 0 Then
                                     newxvalue = CSingle(.TextMatrix(tempRow, 1), False, False)

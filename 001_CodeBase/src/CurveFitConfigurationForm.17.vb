@@ -489,10 +489,8 @@ Partial Friend Class CurveFitConfigurationForm
             DensityCurveCount = SourceFluidObj.NumPressure_DensityCurves 'Number of curves on which there is data.
             For ColIndex = 0 To 9
                 If ColIndex < DensityCurveCount Then
-                    ' Density curves take the raw-data column numbers right after the last
-                    ' enthalpy curve. For example, if the enthalpy curves use columns 5, 6 and 7
-                    ' (three curves), density curves 0, 1 and 2 use columns 8, 9 and 10.
-                    ColYRawDataIndex(FirstDensityCol + ColIndex) = ColYRawDataIndex(FirstEnthalpyCol + EnthCurveCount - 1) + ColIndex + 1
+                    ' Density curves take the raw-data columns after the ten enthalpy columns.
+                    ColYRawDataIndex(FirstDensityCol + ColIndex) = mvarFluidObj.GetDensityTableRawDataFirstCol + ColIndex
                 Else
                     ColYRawDataIndex(FirstDensityCol + ColIndex) = 0
                 End If

@@ -134,8 +134,9 @@ Public Class FluidTests
 
     ' Database, Fluid, Add New Fluid: a gas of molecular weight 44.01 with viscosity 0.025, 0.030
     ' and 0.035 centipoise and cp 0.19, 0.215 and 0.24 Btu/lbm-R at 0, 200 and 400 deg. F, given
-    ' by the fit type FitType, OK'd; AfterAdd (the fluid list window, the new fluid selected) follows.
-    Private Shared Sub AddFluid(ByVal FitType As curvefittypeEnums, Optional ByVal AfterAdd As Action(Of FluidEditListForm) = Nothing)
+    ' by the fit type FitType (Typed types more before the fit), OK'd; AfterAdd (the fluid list
+    ' window, the new fluid selected) follows.
+    Private Shared Sub AddFluid(ByVal FitType As curvefittypeEnums, Optional ByVal AfterAdd As Action(Of FluidEditListForm) = Nothing, Optional ByVal Typed As Action(Of CurveFitConfigurationForm) = Nothing)
         Dialogs.Answer(Of FluidEditListForm)(Sub(f)
                                                  f.BTN_AddFluid.PerformClick()
                                                  If AfterAdd IsNot Nothing Then AfterAdd(f)
@@ -157,6 +158,7 @@ Public Class FluidTests
                         f.GRD_Data.FinishEditing(True)
                     Next
                 Next
+                If Typed IsNot Nothing Then Typed(f)
                 f.LST_CurveFitType.SelectedIndex = f.LST_CurveFitType.AFTListGetIndex(FitType)
                 f.BTN_PerformCurveFit.PerformClick()
                 f.TAB_Data.SelectedTab = f.TAB_EnthalpyData
@@ -198,6 +200,49 @@ Public Class FluidTests
 
         Assert.True(SolverConverged, SolverMessage)
         Assert.InRange(PipeResults(1).Mdot, 0.181284 * 0.9995, 0.181284 * 1.0005)
+    End Sub
+
+    ' The gas of AddFluid by Interpolated X-Y Data with a density table at 14.7 and 30 psia (0.1296,
+    ' 0.1026, 0.0864 and 0.2646, 0.2095, 0.1764 lbm/ft3 at 0, 200, 400 deg. F), the Table state model,
+    ' from 30 to 14.7 psia at 100 deg. F through 80 ft of 0.08 ft pipe. Hand: rho 0.11610 and 0.23705
+    ' lbm/ft3 at 100 deg. F, linear in P; (P1 - P2) rho(Pm) = G^2/gc (f L/2D + ln(rho1/rho2)),
+    ' rho(Pm) 0.176575, Re 162740, f 0.016288: mdot = 0.188952 lbm/s (as an ideal gas 0.181284).
+    <Fact>
+    Public Sub DensityTableOfInterpolatedDataIsSolvedWithItsTable()
+        BuildTwoPressureModel(30, 100, 80, 0.08)
+        AddFluid(curvefittypeEnums.curvefittypeXYInterpolation, Nothing,
+            Sub(f)
+                For Each Cell As String() In {New String() {"1", "14.7"}, New String() {"2", "30"}}
+                    f.GRD_PressDensity.StartEditing(CInt(Cell(0)), 1)
+                    f.GRD_PressDensity.EditText = Cell(1)
+                    f.GRD_PressDensity.FinishEditing(True)
+                Next
+                For Each Cell As String() In {New String() {"18", "0.1296", "0.1026", "0.0864"}, New String() {"19", "0.2646", "0.2095", "0.1764"}}
+                    For Row As Integer = 3 To 5
+                        f.GRD_Data.StartEditing(Row, CInt(Cell(0)))
+                        f.GRD_Data.EditText = Cell(Row - 2)
+                        f.GRD_Data.FinishEditing(True)
+                    Next
+                Next
+            End Sub)
+        FORMMDI.MNU_DatabaseFluid()
+        Dialogs.Answer(Of SystemPropertiesForm_Arrow)(
+            Sub(frm)
+                For Each Item As ListViewItem In frm.LVW_AvailableFluids.Items
+                    Item.Selected = (Item.Text = "Gas 44.01")
+                Next
+                frm.BTN_Add.PerformClick()
+                frm.CMB_EquationOfState.SelectedIndex = frm.CMB_EquationOfState.AFTListGetIndex(StateModelEnum.StateModelTable)
+                frm.BTN_OK.PerformClick()
+            End Sub)
+        Dialogs.AnswerMessage(DialogResult.Yes)
+        Dialogs.AnswerMessage(DialogResult.Yes)
+        FORMMDI.MNU_AnalysisFluid()
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(PipeResults(1).Mdot, 0.188952 * 0.9995, 0.188952 * 1.0005)
     End Sub
 
     ' The gas of AddFluid by polynomials, then Change Fluid Data: molecular weight 28, OK. The fluid
