@@ -59,35 +59,35 @@ Partial Friend Class CJctCheckValve
         AtJunctionReduced = 5
     End Enum
 
-    ' Loss models of the check valve (LossType).
+    ' Loss models of the check valve (LossType), numbered as its window stores them.
     Private Enum modLossType
         UserConstant = 0
-        KvUserConstant = 1
-        KConstant = 2
-        KVariable = 3
-        ReturnedCurve = 4
+        KvUserConstant = 7
+        KConstant = 1
+        KVariable = 2
+        ReturnedCurve = 3
     End Enum
 
-    ' Master-default parameter numbers of the check valve data.
+    ' Master-default parameter numbers of the check valve data, those its list and header use.
     Private Enum MDVConst
-        I_RESTRICTEDAREA = 1
-        I_LOSSCOEFF = 2
-        I_LOSSVALUE = 3
-        I_VALVEINERTIA = 4
-        I_ID = 5
-        I_PRESSUREFLOW = 6
-        I_RESULTS = 7
-        I_REFDENSITY = 8
-        I_AREATYPE = 9
-        I_DELTAPRES = 10
-        I_OPTCODE = 11
-        I_OPTSELECTION = 12
-        I_TRANS_HEAD = 13
-        I_TRANS_FLOW = 14
-        I_ABS_VALS = 15
-        I_TRAN_LABEL = 16
-        I_CLOSEVELOCITY = 17
-        I_OPENINTRANS = 18
+        I_RESTRICTEDAREA = jctcheckvalvelistItems.jctcheckvalvelistCdA
+        I_LOSSCOEFF = jctcheckvalvelistItems.jctcheckvalvelistLossType
+        I_LOSSVALUE = jctcheckvalvelistItems.jctcheckvalvelistLossValue
+        I_VALVEINERTIA = jctcheckvalvelistItems.jctcheckvalvelistInertiaModel
+        I_ID = jctcheckvalvelistItems.jctcheckvalvelistID
+        I_PRESSUREFLOW = jctcheckvalvelistItems.jctcheckvalvelistCurveParams
+        I_RESULTS = jctcheckvalvelistItems.jctcheckvalvelistLossConstants
+        I_REFDENSITY = jctcheckvalvelistItems.jctcheckvalvelistRefDensity
+        I_AREATYPE = jctcheckvalvelistItems.jctcheckvalvelistBaseArea
+        I_DELTAPRES = jctcheckvalvelistItems.jctcheckvalvelistDeltaPressure
+        I_OPTCODE = jctcheckvalvelistItems.jctcheckvalvelistOptFlag
+        I_OPTSELECTION = jctcheckvalvelistItems.jctcheckvalvelistOptConstraint
+        I_TRANS_HEAD = jctcheckvalvelistItems.jctcheckvalvelistOpenTransientData
+        I_TRANS_FLOW = jctcheckvalvelistItems.jctcheckvalvelistCloseTransientData
+        I_ABS_VALS = jctcheckvalvelistItems.jctcheckvalvelistPctValues
+        I_TRAN_LABEL = jctcheckvalvelistItems.jctcheckvalvelistTransientSpecialCondition
+        I_CLOSEVELOCITY = jctcheckvalvelistItems.jctcheckvalvelistCloseVelocity
+        I_OPENINTRANS = jctcheckvalvelistItems.jctcheckvalvelistAllowOpen
     End Enum
 
     ' These variables are used to handle unit types, length

@@ -160,7 +160,7 @@ Partial Friend Class CJctCommon
                         IntCol = IntCol + 1 : .Col = IntCol
                         .Text = "Special" & vbCrLf & "Condition"
                         SetGridColAlignment(LocalGrid, TextAlignEnum.CenterBottom, IntCol, 1)
-                    Case CompMDParams.mdSUPPRESS_ALERTS 'Show or Suppress Alert Warnings
+                    Case CompMDParams.mdSUPPRESS_ALERTS, CompMDParams.mdNUM_ALERTS 'Show or Suppress Alert Warnings; the number of design alerts
                         IntCol = IntCol + 1 : .Col = IntCol
                         .Text = "Design" & vbCrLf & "Alerts"
                         SetGridColAlignment(LocalGrid, TextAlignEnum.RightBottom, IntCol, 1)

@@ -8,58 +8,59 @@ Imports MatLibArrow6
 
 Partial Friend Class CPipe
 
-    ' Codes of the pipe data listed for selection.
+    ' Codes of the pipe data listed for selection: the model data parameter numbers that
+    ' LoadMDHeader and the saved format use.
     Private Enum SELPROPCODE
         SP_NAME = 1
-        SP_DEFSTATUS = 2
-        SP_LENGTH = 3
-        SP_DIAMETER = 4
-        SP_ROUGHNESS = 5
-        SP_ADDLOSS_K = 6
-        SP_DESFACTOR = 7
-        SP_DESFACTOR_LOSSES = 8
-        SP_DESFACTOR_HEATTRANSFER = 9
-        SP_SCALINGFACTOR = 10
-        SP_EQUIVALENT_DIAMETER = 11
+        SP_DEFSTATUS = 10
+        SP_LENGTH = 7
+        SP_DIAMETER = 9
+        SP_ROUGHNESS = 11
+        SP_ADDLOSS_K = 13
+        SP_DESFACTOR = 53
+        SP_DESFACTOR_LOSSES = 54
+        SP_DESFACTOR_HEATTRANSFER = 51
+        SP_SCALINGFACTOR = 104
+        SP_EQUIVALENT_DIAMETER = 105
         SP_NUMPARALLELCONNDUITS = 12
-        SP_FLOW = 13
-        SP_JUNCLABELS = 14
-        SP_GEOMETRY = 15
-        SP_MATERIALNAME = 16
-        SP_SIZENAME = 17
-        SP_TYPENAME = 18
-        SP_HTMODELBOUNDARYTYPE = 19
-        SP_AMBIENTTEMP = 20
-        SP_HEATFLUXHEATRATE = 21
-        SP_INSUL_DATA = 22
-        SP_SPECIALCONDITION = 23
-        SP_NUMBERDESIGNALERTS = 24
-        SP_LABELS = 25
-        SP_ONWORKSPACE = 26
-        SP_INOUTPUT = 27
-        SP_INREPORT = 28
-        SP_SIZINGLEVEL = 29
-        SP_LINK_INDEX = 30
+        SP_FLOW = 28
+        SP_JUNCLABELS = 40
+        SP_GEOMETRY = 8
+        SP_MATERIALNAME = 4
+        SP_SIZENAME = 5
+        SP_TYPENAME = 6
+        SP_HTMODELBOUNDARYTYPE = 25
+        SP_AMBIENTTEMP = 26
+        SP_HEATFLUXHEATRATE = 27
+        SP_INSUL_DATA = 70
+        SP_SPECIALCONDITION = 3
+        SP_NUMBERDESIGNALERTS = 52
+        SP_LABELS = 2
+        SP_ONWORKSPACE = 41
+        SP_INOUTPUT = 42
+        SP_INREPORT = 43
+        SP_SIZINGLEVEL = 30
+        SP_LINK_INDEX = 33
         SP_NUMSELECTEDSIZES = 31
         SP_CONSTRAINTLIST = 32
-        SP_ZERO_COST_IF_INIT = 33
+        SP_ZERO_COST_IF_INIT = 110
         SP_COSTDBSUSED = 34
         SP_MATCOSTMULTS = 35
-        SP_INSTALLCOSTMULTS = 36
-        SP_MAINTCOSTMULTS = 37
-        SP_LOSSCOSTMULTS = 38
-        SP_SERVICESTART = 39
-        SP_SERVICEEND = 40
+        SP_INSTALLCOSTMULTS = 37
+        SP_MAINTCOSTMULTS = 38
+        SP_LOSSCOSTMULTS = 36
+        SP_SERVICESTART = 101
+        SP_SERVICEEND = 102
     End Enum
 
-    ' Codes of the geometry data listed for selection, after those of SELPROPCODE.
-    Private Const SPROPCRITDIAM As Integer = 41
-    Private Const SPROPCRITDIAMO As Integer = 42
-    Private Const SPROPDUCT_WIDTH As Integer = 43
-    Private Const SPROPDUCT_HEIGHT As Integer = 44
-    Private Const SPROPAREA As Integer = 45
-    Private Const SPROPPIPEWETTEDPERIMETERTOTAL As Integer = 46
-    Private Const SPROPIG As Integer = 47
+    ' Parameter numbers of the geometry data listed for selection.
+    Private Const SPROPCRITDIAM As Integer = 55
+    Private Const SPROPCRITDIAMO As Integer = 56
+    Private Const SPROPDUCT_WIDTH As Integer = 66
+    Private Const SPROPDUCT_HEIGHT As Integer = 67
+    Private Const SPROPAREA As Integer = 57
+    Private Const SPROPPIPEWETTEDPERIMETERTOTAL As Integer = 58
+    Private Const SPROPIG As Integer = 59
 	
 	'Pipe Variables
 	

@@ -931,6 +931,7 @@ Module GRAPHICS
                 PipeObj(I).VRIndex = VRIndex
                 With FORMVisual
                     TempLabel = New AFTDiagramLabel(PipeObj(I).VRObject)
+                    TempLabel.Multiline = True
                     TempLabel.ViewName = FORMVisual.DiagramVR.Name
                     TempLabel.Font = VisualOutput.Font
                     .LBL_ObjText.Add(TempLabel)
@@ -969,6 +970,7 @@ Module GRAPHICS
                 JctObj(I).VRIndex = VRIndex
                 With FORMVisual
                     TempLabel = New AFTDiagramLabel(JctObj(I).VRObject)
+                    TempLabel.Multiline = True
                     TempLabel.Font = VisualOutput.Font
                     TempLabel.ViewName = FORMVisual.DiagramVR.Name
                     .LBL_ObjText.Add(TempLabel)

@@ -27,6 +27,7 @@ Module INPUTMOD
         FillMDGeneral()
         FillMDNotes()
         FillMDPipeGrid(0)
+        FillMDPipeElevations()
         FillMDJctGrid(0, 0)
         FillMDJctTransient()
         FillOrHideJctRawData()
@@ -78,8 +79,9 @@ Module INPUTMOD
 
     ''' <summary>
     ''' The Pipes grid: the header of the chosen model data parameters (GeneralPipeDataObj), then a
-    ''' row for each pipe, or only row GridRow again when it is above 0. A column gets its value by
-    ''' its heading; RowData holds the pipe index.
+    ''' row for each pipe chosen in the Model Data Control (ShowInModelData), or only row GridRow
+    ''' again when it is above 0. A column gets its value by its heading; RowData holds the pipe
+    ''' index.
     ''' </summary>
     Friend Sub FillMDPipeGrid(ByVal GridRow As Integer)
         If FORMInput Is Nothing Or GeneralPipeDataObj Is Nothing Then Exit Sub
@@ -91,9 +93,12 @@ Module INPUTMOD
                 Exit Sub
             End If
         End If
+        Grid.InitAFTGrid(FORMInput.Name, True)
         GeneralPipeDataObj.LoadMDHeader(Grid)
+        ColorMDHeader(Grid)
         Grid.Rows = 1
         For Each i As Integer In MDPipeOrder
+            If PipeObj(i).ShowInModelData = 0 Then Continue For
             Grid.Rows = Grid.Rows + 1
             WritePipeRow(Grid, Grid.Rows - 1, i)
         Next
@@ -102,15 +107,127 @@ Module INPUTMOD
     Private Sub WritePipeRow(ByVal Grid As RENVEVIAGrid, ByVal Row As Integer, ByVal PipeIndex As Integer)
         Dim c As Integer
         Dim Pipe As CPipe = PipeObj(PipeIndex)
+        Dim Parent As CPipe = ParentPipe(Pipe.Number)
+        Dim ParentCells(Grid.Cols - 1) As String
         Grid.RowData(Row) = PipeIndex
         Grid.TextMatrix(Row, 0) = CStr(Pipe.Number)
         For c = 1 To Grid.Cols - 1
-            Grid.TextMatrix(Row, c) = PipeCellText(Pipe, Replace(Grid.TextMatrix(0, c), vbCrLf, " "))
+            Dim Heading As String = Replace(Grid.TextMatrix(0, c), vbCrLf, " ")
+            Grid.TextMatrix(Row, c) = PipeCellText(Pipe, Heading)
+            ' Whether a pipe is defined is worked out from the model as it stands.
+            If Parent IsNot Nothing Then ParentCells(c) = If(Heading = "Pipe Defined", Grid.TextMatrix(Row, c), PipeCellText(Parent, Heading))
         Next c
+        ColorMDRow(Grid, Row, If(Parent Is Nothing, Nothing, ParentCells))
     End Sub
 
-    ''' <summary>The value of Pipe under the heading Heading; "" for a heading not listed here.</summary>
+    ''' <summary>The pipe as the parent scenario holds it; Nothing in the base scenario and for a pipe the parent lacks.</summary>
+    Private Function ParentPipe(ByVal Number As Integer) As CPipe
+        If ScenarioMgr Is Nothing Then Return Nothing
+        Dim Index As Integer = ScenarioMgr.FindParentArrayIndex(2, Number)
+        If Index = 0 Then Return Nothing
+        Dim DataString As String = ""
+        ScenarioMgr.GetParentPipeInfo(Index, Number, DataString)
+        Dim Parent As New CPipe
+        Parent.ThisIsATempObj = True
+        Parent.ParseData(DataString, appNumbers.appNumberCurrent, 0)
+        Return Parent
+    End Function
+
+    ''' <summary>
+    ''' The cells of junction JctIndex as the parent scenario holds it, written as a row of Grid
+    ''' that is taken away again; Nothing in the base scenario and for a junction the parent lacks.
+    ''' </summary>
+    Private Function ParentJctCells(ByVal Grid As RENVEVIAGrid, ByVal JctIndex As Integer) As String()
+        If ScenarioMgr Is Nothing Then Return Nothing
+        Dim Number As Integer = JctObj(JctIndex).Number
+        Dim Index As Integer = ScenarioMgr.FindParentArrayIndex(1, Number)
+        If Index = 0 Then Return Nothing
+        Dim DataString As String = ""
+        ScenarioMgr.GetParentJctInfo(Index, Number, DataString)
+        Dim Parent As New CJctCommon
+        Parent.InitializeJctType(JctObj(JctIndex).JctType)
+        Parent.ThisIsATempObj = True
+        Parent.ParseData(DataString, False, appNumbers.appNumberCurrent, 0, -1)
+        Parent.Defined = JctObj(JctIndex).Defined
+        Parent.FillMDGrid(JctObj(JctIndex).JctType, 0, Grid, 0)
+        Dim Cells() As String = Enumerable.Range(0, Grid.Cols).Select(Function(c) Grid.TextMatrix(Grid.Rows - 1, c)).ToArray()
+        Grid.RemoveItem(Grid.Rows - 1)
+        Return Cells
+    End Function
+
+    ''' <summary>The header row in the Model Data Control's header colour, or plain when black and white is chosen.</summary>
+    Private Sub ColorMDHeader(ByVal Grid As RENVEVIAGrid)
+        SetGridCellColor(Grid, If(MDPref.ShowGridsBW, Grid.BackColorFixed, MDPref.HeaderColor), 0, 0, 0, Grid.Cols - 1)
+    End Sub
+
+    ''' <summary>
+    ''' Row Row in the current scenario's colour (the last of the Model Data Control's scenario
+    ''' colours), each of its cells that differs from ParentCells, the object's cells in the parent
+    ''' scenario, marked as the control's data change type says: 1 the highlight colour, 2 an
+    ''' outline, 3 both.
+    ''' </summary>
+    Private Sub ColorMDRow(ByVal Grid As RENVEVIAGrid, ByVal Row As Integer, ByVal ParentCells() As String)
+        Dim c As Integer
+        With MDPref
+            If .NumScenarioColors > 0 Then SetGridCellColor(Grid, .ScenarioColors(.NumScenarioColors), Row, 1, Row, Grid.Cols - 1)
+            If ParentCells Is Nothing Then Exit Sub
+            For c = 1 To Math.Min(Grid.Cols, ParentCells.Length) - 1
+                If ParentCells(c) <> Grid.TextMatrix(Row, c) Then
+                    If .DataChangeType = 1 Or .DataChangeType = 3 Then SetGridCellColor(Grid, .DataChangeColor, Row, c)
+                    If .DataChangeType = 2 Or .DataChangeType = 3 Then Grid.DrawOutlineBorder(Row, c, 1)
+                End If
+            Next c
+        End With
+    End Sub
+
+    ''' <summary>
+    ''' The Pipe Elevations page, shown when the Model Data Control's Show Pipe Elevation Data is
+    ''' ticked: a row for each chosen pipe that MDPref.PipeElevStyle asks for (1 those with
+    ''' intermediate elevations, 2 those not horizontal, 3 all) with its inlet, intermediate and
+    ''' outlet elevations in its elevation units.
+    ''' </summary>
+    Private Sub FillMDPipeElevations()
+        Dim Grid As RENVEVIAGrid = FORMInput.GRD_PipeElevation
+        Dim Page As C1.Win.C1Command.C1DockingTabPage = TryCast(Grid.Parent, C1.Win.C1Command.C1DockingTabPage)
+        If Page Is Nothing Then
+            Page = New C1.Win.C1Command.C1DockingTabPage With {.Text = "Pipe Elevations"}
+            FORMInput.TAB_MDPipes.TabPages.Add(Page)
+            PutOnPage(Grid, Page)
+        End If
+        Page.TabVisible = MDPref.PipeElevStyle > 0
+        Dim Headings() As String = {"Pipe", "Inlet" & vbCrLf & "Elevation", "Intermediate" & vbCrLf & "Elevations", "Outlet" & vbCrLf & "Elevation", "Elevation" & vbCrLf & "Units"}
+        Grid.Rows = 1
+        Grid.Cols = Headings.Length
+        For c As Integer = 0 To Headings.Length - 1
+            Grid.TextMatrix(0, c) = Headings(c)
+        Next
+        ColorMDHeader(Grid)
+        If MDPref.PipeElevStyle = 0 Then Exit Sub
+        For Each i As Integer In MDPipeOrder
+            With PipeObj(i)
+                If .ShowInModelData = 0 Or .NumLengthSegments < 1 Then Continue For
+                Dim Elevations As New List(Of Single) From {.BeginElevation}
+                For Segment As Integer = 1 To .NumLengthSegments
+                    Elevations.Add(.LengthSegmentEndElev(Segment))
+                Next
+                If MDPref.PipeElevStyle = 1 And Elevations.Count < 3 Then Continue For
+                If MDPref.PipeElevStyle = 2 And Elevations.All(Function(e) e = Elevations(0)) Then Continue For
+                Grid.AddItem(CStr(.Number) & vbTab & ToSTR(Elevations.First()) & vbTab & String.Join(", ", Elevations.Skip(1).Take(Elevations.Count - 2).Select(Function(e) ToSTR(e))) & vbTab & ToSTR(Elevations.Last()) & vbTab & .ElevationUnits)
+                Grid.RowData(Grid.Rows - 1) = i
+            End With
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' The value of Pipe under the heading Heading, in the units of the pipe's window (a flow area
+    ''' or wetted perimeter worked out from the diameter in the diameter's units); "" for a value
+    ''' not given and for a heading not listed here.
+    ''' </summary>
     Private Function PipeCellText(ByVal Pipe As CPipe, ByVal Heading As String) As String
+        Dim Layer As Integer = Array.FindIndex(HTLayerNames, Function(n) Heading.StartsWith(n & " ")) + 1
+        If Layer > 0 Then Return HTLayerCellText(Pipe.HTResistance(Layer), Heading.Substring(HTLayerNames(Layer - 1).Length + 1))
+        Dim Geometry As Integer = Pipe.Geometry
+        Dim Modelled As Integer = Pipe.HeatTransferModel
         Select Case Heading
             Case "Name"
                 Return Pipe.Name
@@ -135,14 +252,141 @@ Module INPUTMOD
             Case "Design Factor"
                 Return CStr(Pipe.DesignFactor)
             Case "Junctions (Up,Down)"
-                Return JctNumberText(Pipe.JctIndexAtPipeEnd(1)) & "," & JctNumberText(Pipe.JctIndexAtPipeEnd(2))
+                Return JctNumberText(Pipe.UpstreamJctLabel) & "," & JctNumberText(Pipe.DownstreamJctLabel)
+            Case "Friction Data Set"
+                Return If(EmptyString(Pipe.RoughnessDB), "Unspecified", Pipe.RoughnessDB)
+            Case "Roughness", "Roughness Units"
+                Select Case Pipe.RoughnessType
+                    Case RoughTypeEnum.e, RoughTypeEnum.Resistance
+                        Return If(Heading = "Roughness", ValueIfUnits(Pipe.Roughness, Pipe.RoughnessUnits), UnitsIfGiven(Pipe.RoughnessUnits))
+                    Case RoughTypeEnum.eRelative, RoughTypeEnum.CHazen, RoughTypeEnum.FrictionFactor
+                        Return If(Heading = "Roughness", ToSTR(Pipe.Roughness), PIPEMod.GetRoughText(Pipe.RoughnessType))
+                    Case RoughTypeEnum.Frictionless
+                        Return If(Heading = "Roughness", "Frictionless", "")
+                End Select
+                Return If(Heading = "Roughness", PIPEMod.GetRoughText(Pipe.RoughnessType), "")
+            Case "Losses (K)"
+                Return ToSTR(Pipe.Losses)
+            Case "Added Equivalent Length"
+                Return ToSTR(Pipe.PipeTotalEquivLengthFeet * If(COMPDATA.SystemData.AltLossFactorMethod = alternateLossMethodEnum.alternateLossMethodEquivLength_Metric, Convert_From_Feet("meters"), 1.0!))
+            Case "Equivalent Length Units"
+                Return If(COMPDATA.SystemData.AltLossFactorMethod = alternateLossMethodEnum.alternateLossMethodEquivLength_Metric, "meters", "feet")
+            Case "Design Factor For Losses"
+                Return ToSTR(Pipe.DesignFactorLosses)
+            Case "Design Factor Heat Transfer"
+                Return ToSTR(Pipe.DesignFactorHeatTransfer)
+            Case "Scaling Factor (%)"
+                Return ToSTR(Pipe.ScalingFactor(diaChangeEnum.diaInput))
+            Case "Scaled Hyd. Diam."
+                Return ValueIfUnits(CSng(Pipe.IDFeet(diaChangeEnum.diaInputReduced) * Convert_From_Feet(Pipe.IDUnits)), Pipe.IDUnits)
+            Case "Scaled Hyd. Diam. Units"
+                Return UnitsIfGiven(Pipe.IDUnits)
+            Case "Number Parallel Pipes"
+                Return ToSTR(Pipe.NumParallelPipes)
+            Case "Initial Flow"
+                Return ValueIfUnits(CSng(Pipe.InitialFlow), Pipe.InitialFlowUnits)
+            Case "Initial Flow Units"
+                Return UnitsIfGiven(Pipe.InitialFlowUnits)
+            Case "Thermal Boundary"
+                Return Choose(Modelled + 1, "Adiabatic", "Isothermal", "Convective Heat Transfer", "Constant Heat Flux", "Constant Heat Rate", "Convective Heat Transfer and Heat Flux")
+            Case "Ambient Temp."
+                Return ValueIfUnits(Pipe.AmbientTemperature, Pipe.AmbientTemperatureUnits)
+            Case "Ambient Temp. Units"
+                Return UnitsIfGiven(Pipe.AmbientTemperatureUnits)
+            Case "Heat Flux/Rate"
+                If Modelled = 3 Or Modelled = 4 Then Return ValueIfUnits(Pipe.U, Pipe.U_Units)
+                If Modelled = 5 Then Return ValueIfUnits(Pipe.HeatFluxWithConvection, Pipe.HeatFluxWithConvectionUnits)
+            Case "Heat Flux/ Rate Units"
+                If Modelled = 3 Or Modelled = 4 Then Return UnitsIfGiven(Pipe.U_Units)
+                If Modelled = 5 Then Return UnitsIfGiven(Pipe.HeatFluxWithConvectionUnits)
+            Case "Heat Transfer Geometry"
+                Return PIPEMod.GetResistanceText(Pipe.ResistanceGeometry)
+            Case "Convection Units"
+                If Modelled = 2 Or Modelled = 5 Then Return UnitsIfGiven(Pipe.U_Units)
+            Case "Conductivity Units"
+                Return UnitsIfGiven(Pipe.ConductivityUnits)
+            Case "Thickness Units"
+                Return UnitsIfGiven(Pipe.ThicknessUnits)
+            Case "Outer Pipe ID", "Outer Pipe ID Units", "Inner Pipe OD", "Inner Pipe OD Units"
+                If Geometry = PipeGeomEnum.pipeGeomAnnulus Then Return NonCylinderText(Pipe, Heading)
+            Case "Duct Width", "Duct Width Units", "Duct Height", "Duct Height Units"
+                If Geometry = PipeGeomEnum.pipeGeomRectangular Then Return NonCylinderText(Pipe, Heading)
+            Case "Coil Diameter", "Coil Diameter Units"
+                If Geometry = PipeGeomEnum.pipeGeomHelical Then Return NonCylinderText(Pipe, Heading)
+            Case "Flow Area", "Flow Area Units", "Wetted Perim.", "Wetted Perim. Units"
+                If Geometry = PipeGeomEnum.pipeGeomNonCylinder Then Return NonCylinderText(Pipe, Heading)
+                If Not UnitsExist(Pipe.IDUnits) Then Return ""
+                If Heading = "Flow Area" Then Return ToSTR(CSng(Pipe.Area(diaChangeEnum.diaInput) * Convert_From_Feet(Pipe.IDUnits) ^ 2))
+                If Heading = "Wetted Perim." Then Return ToSTR(CSng(Pipe.Perimeter(diaChangeEnum.diaInput) * Convert_From_Feet(Pipe.IDUnits)))
+                Return Pipe.IDUnits & If(Heading = "Flow Area Units", "2", "")
+            Case "Special Condition"
+                Return If(Pipe.SpecialCondition = 1, "Closed", "None")
+            Case "Design Alerts"
+                Return ToSTR(Pipe.NumDesignAlerts)
+            Case "Show Number/Name/Size/Schedule"
+                Dim Shown As String = String.Join(", ", {"Number", "Name", "Size", "Schedule"}.Where(Function(t, k) Pipe.IsTextShownOnWksp(1 << k)))
+                Return If(Pipe.ShowNameNum = 0 Or Shown = "", "None", Shown)
+            Case "Show On Workspace"
+                Return If(Pipe.ShowOnWorkspace = 0, "Not Shown", "Shown")
+            Case "Show In Output"
+                Return If(Pipe.ShowInOutput = 0, "Not Shown", "Shown")
+            Case "Show On Visual Report"
+                Dim OnReport As String = String.Join(",", {"Pipe", "Number", "Name", "Data"}.Where(Function(t, k) GetBit((New Integer() {5, 1, 2, 4})(k), Pipe.ShowOnVR) = 1))
+                Return If(OnReport = "", "None", OnReport)
         End Select
         Return ""
     End Function
 
-    Private Function JctNumberText(ByVal JctIndex As Integer) As String
-        If JctIndex < 1 OrElse JctObj Is Nothing OrElse JctIndex > UBound(JctObj) OrElse JctObj(JctIndex) Is Nothing Then Return ""
-        Return CStr(JctObj(JctIndex).Number)
+    ' The heat transfer resistance layers of a pipe (HTResistance 1 to 6) as the headings of its
+    ' resistance data name them.
+    Private ReadOnly HTLayerNames() As String = {"Internal", "Pipe Wall", "Insulation #1", "Insulation #2", "Insulation #3", "External"}
+
+    ''' <summary>The value of a heat transfer resistance layer under the rest of its heading, Item.</summary>
+    Private Function HTLayerCellText(ByVal Layer As CHTResistance, ByVal Item As String) As String
+        Select Case Item
+            Case "Applied"
+                Return If(Layer.Applied <> 0, "Yes", "No")
+            Case "Area Ratio"
+                Return ToSTR(Layer.HTAreaRatio)
+            Case "Insulation Type"
+                Return If(Layer.InternalResistanceFlag <> 0, "Internal", "External")
+            Case "Thickness"
+                Return ToSTR(Layer.Thickness)
+            Case "Conductivity"
+                Return If(Layer.Conductivity < 0, Layer.ConductivitySourceName, ToSTR(Layer.Conductivity))
+            Case "Data Source"
+                Return Layer.ConductivitySourceName
+            Case "Convection Coef."
+                Return If(Layer.ConductivitySourceType = 1, FLUID.GetInternalConvectionModelText(CInt(Layer.ConvectionCoeff)), ToSTR(Layer.ConvectionCoeff))
+            Case "Convection"
+                Return ToSTR(Layer.ConvectionCoeff)
+        End Select
+        Return ""
+    End Function
+
+    ''' <summary>
+    ''' The second dimension of a pipe of another shape (inner pipe OD, duct height, wetted
+    ''' perimeter) for those headings, else the first, or its units for a units heading.
+    ''' </summary>
+    Private Function NonCylinderText(ByVal Pipe As CPipe, ByVal Heading As String) As String
+        Dim Second As Boolean = Heading.StartsWith("Inner Pipe OD") Or Heading.StartsWith("Duct Height") Or Heading.StartsWith("Wetted Perim.")
+        Dim Units As String = If(Second, Pipe.NonCylinderDimension2Units, Pipe.NonCylinderDimension1Units)
+        If Heading.EndsWith("Units") Then Return UnitsIfGiven(Units)
+        Return ValueIfUnits(If(Second, Pipe.NonCylinderDimension2, Pipe.NonCylinderDimension1), Units)
+    End Function
+
+    ' A value whose units are given; "" when they are not.
+    Private Function ValueIfUnits(ByVal Value As Single, ByVal Units As String) As String
+        Return If(UnitsExist(Units), ToSTR(Value), "")
+    End Function
+
+    Private Function UnitsIfGiven(ByVal Units As String) As String
+        Return If(UnitsExist(Units), Units, "")
+    End Function
+
+    ' The number of a junction a pipe end joins (its tag); "" for none.
+    Private Function JctNumberText(ByVal JctLabel As Integer) As String
+        Return If(JctLabel > 0, CStr(JctLabel), "")
     End Function
 
     ''' <summary>
@@ -159,6 +403,7 @@ Module INPUTMOD
                     Dim JctIndex As Integer = CInt(Grid.RowData(GridRow))
                     If JctIndex > 0 Then
                         JctObj(JctIndex).FillMDGrid(JctObj(JctIndex).JctType, GridRow, Grid, 1)
+                        ColorMDRow(Grid, GridRow, ParentJctCells(Grid, JctIndex))
                         Exit Sub
                     End If
                 End If
@@ -176,7 +421,7 @@ Module INPUTMOD
 
             Dim Types As New List(Of Integer)
             For Each j As Integer In MDJctOrder
-                If Not Types.Contains(JctObj(j).JctType) Then Types.Add(JctObj(j).JctType)
+                If JctObj(j).ShowInModelData <> 0 And Not Types.Contains(JctObj(j).JctType) Then Types.Add(JctObj(j).JctType)
             Next
             Types.Sort()
             For Each JctType As Integer In Types
@@ -191,9 +436,13 @@ Module INPUTMOD
                 .TAB_MDJunctions.TabPages.Add(Page)
                 .GRDLST_JunctionInput.Add(Grid)
                 AllJctTypeObj.LoadMDHeader(JctType, Grid)
+                ColorMDHeader(Grid)
                 Grid.Rows = 1
                 For Each j As Integer In MDJctOrder
-                    If JctObj(j).JctType = JctType Then JctObj(j).FillMDGrid(JctType, 0, Grid, 0)
+                    If JctObj(j).JctType <> JctType Or JctObj(j).ShowInModelData = 0 Then Continue For
+                    JctObj(j).FillMDGrid(JctType, 0, Grid, 0)
+                    Dim Row As Integer = Grid.Rows - 1
+                    ColorMDRow(Grid, Row, ParentJctCells(Grid, j))
                 Next
             Next
         End With

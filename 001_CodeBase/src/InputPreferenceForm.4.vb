@@ -337,8 +337,11 @@ Partial Friend Class InputPreferenceForm
 
     Private Sub BTN_SelectPipes_Invert_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_SelectPipes_Invert.Click
         Dim I As Integer
+        ' The selection is read first: under Mono a list left with nothing selected selects its
+        ' first item, which the loop would then read.
+        Dim WasSelected As New List(Of Integer)(LST_ShowPipes.SelectedIndices.Cast(Of Integer)())
         For I = LST_ShowPipes.Items.Count - 1 To 0 Step -1
-            LST_ShowPipes.SetSelected(I, Not LST_ShowPipes.GetSelected(I))
+            LST_ShowPipes.SetSelected(I, Not WasSelected.Contains(I))
         Next I
     End Sub
 
@@ -370,8 +373,11 @@ Partial Friend Class InputPreferenceForm
 
     Private Sub BTN_SelectJcts_Invert_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_SelectJcts_Invert.Click
         Dim I As Integer
+        ' The selection is read first: under Mono a list left with nothing selected selects its
+        ' first item, which the loop would then read.
+        Dim WasSelected As New List(Of Integer)(LST_ShowJcts.SelectedIndices.Cast(Of Integer)())
         For I = LST_ShowJcts.Items.Count - 1 To 0 Step -1
-            LST_ShowJcts.SetSelected(I, Not LST_ShowJcts.GetSelected(I))
+            LST_ShowJcts.SetSelected(I, Not WasSelected.Contains(I))
         Next I
     End Sub
 

@@ -572,6 +572,9 @@ Partial Public Class MDI_Form
     Public Sub MNU_ViewModelData()
         Dim TempForm As New InputPreferenceForm
         TempForm.ShowDialog(Me)
+        If TempForm.Cancelled Then Exit Sub
+        WorkspaceChangeFlag = True
+        FORMInput.RefreshForm()
     End Sub
 
     ''' <summary>

@@ -911,4 +911,235 @@ Public Class GraphOutputTests
         Next
     End Sub
 
+    ''' <summary>
+    ''' Air from J1 (35 psia, 90 deg. F, at 0 ft) through P1 (120 ft x 0.1 ft) to J2 (a branch or
+    ''' Middle, at 12 ft), P2 (80 ft x 0.08 ft) to a valve of K 3.5 set in its window (J3, at 5 ft)
+    ''' and P3 (30 m x 1.2 in) to J4 (20 psia, 90 deg. F, at 0 ft).
+    ''' </summary>
+    Private Shared Sub BuildModelDataLine(Optional ByVal Middle As JunctionTypeEnum = JunctionTypeEnum.BRANCH)
+        Dim Api As New AFTAPI.AFTAPIService
+        Dim Types() As JunctionTypeEnum = {JunctionTypeEnum.PRESSURE_KNOWN, Middle, JunctionTypeEnum.VALVE, JunctionTypeEnum.PRESSURE_KNOWN}
+        For Tag As Integer = 1 To 4
+            Assert.Equal("", Api.AFTAPIAddJctByCoords(Types(Tag - 1), Tag, 150 * Tag, 100))
+            If Tag > 1 Then Assert.Equal("", Api.AFTAPIAddPipe(Tag - 1, Tag - 1, Tag))
+        Next
+        AutoConnectAll(False)
+        For Each Jct As Object() In {New Object() {1, 35.0!, 0.0!}, New Object() {2, 0.0!, 12.0!}, New Object() {3, 0.0!, 5.0!}, New Object() {4, 20.0!, 0.0!}}
+            With JctObj(JctIndexFromTag(CInt(Jct(0))))
+                .ElevationUnits = "feet" : .Elevation = CSng(Jct(2))
+                If .JctType = JunctionTypeEnum.PRESSURE_KNOWN Then
+                    .JPresKnown.Pressure = CSng(Jct(1)) : .JPresKnown.PressureUnits = "psia" : .JPresKnown.Temperature = 90 : .JPresKnown.TemperatureUnits = "deg. F"
+                End If
+            End With
+        Next
+        For Each P As Object() In {New Object() {1, 120.0!, "feet", 0.1!, "feet"}, New Object() {2, 80.0!, "feet", 0.08!, "feet"}, New Object() {3, 30.0!, "meters", 1.2!, "inches"}}
+            With PipeObj(PipeIndexFromTag(CInt(P(0))))
+                .LengthUnits = CStr(P(2)) : .AddLengthSegment(CSng(P(1))) : .IDUnits = CStr(P(4)) : .ID = CSng(P(3))
+                .SetEndElevationsToJcts() : .IsPipeDefined(True)
+            End With
+        Next
+        ReDim SystemData.ProjectFluid(1)
+        SystemData.ProjectFluid(1) = New CFluid With {.FluidName = "air"}
+        SystemData.NumberOfProjectFluids = 1
+        SolverTests.SetInWindow(Of ValveForm)(JctIndexFromTag(3), Sub(f)
+                                                                      f.OPT_Loss_KConstant.Checked = True
+                                                                      f.TXT_Loss.Text = "3.5"
+                                                                      f.BTN_OK.PerformClick()
+                                                                  End Sub)
+        SetModelStatus(False, True, False)
+    End Sub
+
+    Private Shared Sub Tick(ByVal List As CheckedListBox, ByVal ParamArray Names() As String)
+        For k As Integer = 0 To List.Items.Count - 1
+            If Names.Contains(List.GetItemText(List.Items(k))) Then List.SetItemChecked(k, True)
+        Next
+    End Sub
+
+    ' Selects the objects of the Show Selected list whose indexes are Indexes, and no others.
+    Private Shared Sub Choose(ByVal List As AFTListBox, ByVal ParamArray Indexes() As Integer)
+        For k As Integer = 0 To List.Items.Count - 1
+            List.SetSelected(k, Indexes.Contains(List.AFTList(k).Value))
+        Next
+    End Sub
+
+    Private Shared Function Cells(ByVal Grid As RENVEVIAGrid, ByVal Row As Integer, ByVal ParamArray Headers() As String) As String()
+        Return Headers.Select(Function(h) Grid.TextMatrix(Row, ColumnOf(Grid, h))).ToArray()
+    End Function
+
+    Private Shared Function FirstColumn(ByVal Grid As RENVEVIAGrid) As String()
+        Return Enumerable.Range(1, Grid.Rows - 1).Select(Function(r) Grid.TextMatrix(r, 0)).ToArray()
+    End Function
+
+    ' BuildModelDataLine, P1 with a roughness of 0.0018 inches and an initial flow of 0.3 lbm/sec,
+    ' P2 isothermal at 80 deg. F; Flow Area and Wetted Perimiter ticked in the Model Data Control
+    ' besides its default pipe parameters. Each column shows the pipe's value in its window's
+    ' units. Hand: P1 120 feet, 0.1 feet, junctions 1,2, flow area pi/4 x 0.1^2 = 0.0078540
+    ' feet2, wetted perimeter pi x 0.1 = 0.31416 feet; P3 pi/4 x 1.2^2 = 1.13097 inches2; the
+    ' default columns: no friction data set, K 0, no special condition.
+    <Fact>
+    Public Sub ModelDataPipeColumnsShowThePickedParameters()
+        BuildModelDataLine()
+        With PipeObj(1) : .RoughnessUnits = "inches" : .Roughness = 0.0018 : .InitialFlowUnits = "lbm/sec" : .InitialFlow = 0.3 : End With
+        With PipeObj(2) : .HeatTransferModel = 1 : .AmbientTemperatureUnits = "deg. F" : .AmbientTemperature = 80 : End With
+        Dialogs.Answer(Of InputPreferenceForm)(Sub(frm)
+                                                   Tick(frm.LST_PipeInputs, "Flow Area", "Wetted Perimiter")
+                                                   frm.BTN_OK.PerformClick()
+                                               End Sub)
+        FORMMDI.MNU_ViewModelData()
+        FORMMDI.SetActiveForm(FORMInput)
+        Assert.Empty(Dialogs.Messages)
+        Dim Grid As RENVEVIAGrid = FORMInput.GRD_PipeInput
+        Assert.Equal({"120", "feet", "0.1", "feet", "1,2", "feet2", "feet"}, Cells(Grid, 1, "Length", "Length Units", "Hydraulic Diameter", "Hydraulic Diam. Units", "Junctions", "Flow Area Units", "Wetted Perim. Units"))
+        Assert.Equal(0.007854, CDbl(Cells(Grid, 1, "Flow Area")(0)), 6)
+        Assert.Equal(0.31416, CDbl(Cells(Grid, 1, "Wetted Perim.")(0)), 5)
+        Assert.Equal(1.13097, CDbl(Cells(Grid, 3, "Flow Area")(0)), 4)
+        Assert.Equal("inches2", Cells(Grid, 3, "Flow Area Units")(0))
+        Assert.Equal({"Unspecified", "0.0018", "inches", "0", "0.3", "lbm/sec", "Adiabatic", "None"}, Cells(Grid, 1, "Friction Data Set", "Roughness", "Roughness Units", "Losses (K)", "Initial Flow", "Initial Flow Units", "Thermal Boundary", "Special Condition"))
+        Assert.Equal({"Isothermal", "80", "deg. F"}, Cells(Grid, 2, "Thermal Boundary", "Ambient Temp.", "Ambient Temp. Units"))
+    End Sub
+
+    ' The Model Data window open, then the Model Data Control with P2, P3 and J1, J4 chosen on its
+    ' Show Selected page: its OK leaves the window showing those alone, on one Assigned Pressure
+    ' page.
+    <Fact>
+    Public Sub ModelDataControlOkShowsTheChosenPipesAndJunctions()
+        BuildModelDataLine()
+        FORMMDI.SetActiveForm(FORMInput)
+        Assert.Equal({"1", "2", "3"}, FirstColumn(FORMInput.GRD_PipeInput))
+        Dialogs.Answer(Of InputPreferenceForm)(Sub(frm)
+                                                   Choose(frm.LST_ShowPipes, PipeIndexFromTag(2), PipeIndexFromTag(3))
+                                                   Choose(frm.LST_ShowJcts, JctIndexFromTag(1), JctIndexFromTag(4))
+                                                   frm.BTN_OK.PerformClick()
+                                               End Sub)
+        FORMMDI.MNU_ViewModelData()
+        Assert.Empty(Dialogs.Messages)
+        Assert.Equal({"2", "3"}, FirstColumn(FORMInput.GRD_PipeInput))
+        Assert.Equal({"1", "4"}, FirstColumn(FORMInput.GRDLST_JunctionInput.Single()))
+    End Sub
+
+    ' Invert on the Show Selected page: P2 and P3 selected give P1, J2 to J4 give J1, which the
+    ' window then shows.
+    <Fact>
+    Public Sub InvertOfTheShownPipesAndJunctionsSelectsTheOthers()
+        BuildModelDataLine()
+        Dialogs.Answer(Of InputPreferenceForm)(Sub(frm)
+                                                   PipeFormsTests.ShowTabOf(frm.LST_ShowPipes, frm.TAB_Input)
+                                                   Choose(frm.LST_ShowPipes, PipeIndexFromTag(2), PipeIndexFromTag(3))
+                                                   frm.BTN_SelectPipes_Invert.PerformClick()
+                                                   Choose(frm.LST_ShowJcts, JctIndexFromTag(2), JctIndexFromTag(3), JctIndexFromTag(4))
+                                                   frm.BTN_SelectJcts_Invert.PerformClick()
+                                                   frm.BTN_OK.PerformClick()
+                                               End Sub)
+        FORMMDI.MNU_ViewModelData()
+        FORMMDI.SetActiveForm(FORMInput)
+        Assert.Empty(Dialogs.Messages)
+        Assert.Equal({"1"}, FirstColumn(FORMInput.GRD_PipeInput))
+        Assert.Equal({"1"}, FirstColumn(FORMInput.GRDLST_JunctionInput.Single()))
+    End Sub
+
+    ' Show Pipe Elevation Data, all pipes: the Pipe Elevations page lists each pipe's inlet and
+    ' outlet elevations, its junctions': P1 0 -> 12 ft, P2 12 -> 5 ft, P3 5 -> 0 ft.
+    <Fact>
+    Public Sub ModelDataShowsThePipeElevations()
+        BuildModelDataLine()
+        Dialogs.Answer(Of InputPreferenceForm)(Sub(frm)
+                                                   frm.CHK_ShowPipeElev.Checked = True
+                                                   frm.OPT_ShowPipeElev_All.Checked = True
+                                                   frm.BTN_OK.PerformClick()
+                                               End Sub)
+        FORMMDI.MNU_ViewModelData()
+        FORMMDI.SetActiveForm(FORMInput)
+        Assert.Empty(Dialogs.Messages)
+        Dim Grid As RENVEVIAGrid = FORMInput.GRD_PipeElevation
+        Assert.True(CType(Grid.Parent, C1.Win.C1Command.C1DockingTabPage).TabVisible)
+        Assert.Equal({"1 0 12 feet", "2 12 5 feet", "3 5 0 feet"}, Enumerable.Range(1, Grid.Rows - 1).Select(Function(r) r & " " & String.Join(" ", Cells(Grid, r, "Inlet", "Outlet", "Elevation Units"))))
+    End Sub
+
+    ' BuildModelDataLine with a child scenario "Longer" in which P2 is 95 ft long (80 ft in the
+    ' base); the Model Data Control's highlight colour Orange and header colour Plum: P2's length
+    ' cell is orange, P1's keeps the current scenario's colour (white), the header row is plum.
+    <Fact>
+    Public Sub ModelDataShowsTheChangeAndHeaderColours()
+        BuildModelDataLine()
+        ' The child's load asks about the air, a fluid of its own; the model's is kept.
+        SystemData.ProjectFluid(1).FluidType = FluidTypeEnum.FluidTypeArrowSingle
+        Dialogs.Answer(Of GeneralOptionsForm)(Sub(f)
+                                                   f.OPT_GeneralOptions_Option2.Checked = True
+                                                   f.BTN_OK.PerformClick()
+                                               End Sub)
+        Dim Api As New AFTAPI.AFTAPIService
+        Assert.Equal("", Api.AFTAPICreateScenario(ScenarioMgr.Scenario(1).FullPath, "Longer"))
+        Assert.EndsWith("Longer", ScenarioMgr.CurrentPathName)
+        Dialogs.Answer(Of PipeForm)(Sub(frm)
+                                        frm.TXT_Length.Text = "95"
+                                        frm.BTN_OK.PerformClick()
+                                    End Sub)
+        FORMWorkspace.WorkspacePipeIndex = PipeIndexFromTag(2)
+        OpenSpecWindow()
+        Dialogs.Answer(Of InputPreferenceForm)(Sub(frm)
+                                                   PipeFormsTests.ShowTabOf(frm.BTN_SelectHighlightColor, frm.TAB_Input)
+                                                   WorkspaceDisplayTests.AnswerColor(Drawing.Color.Orange)
+                                                   frm.BTN_SelectHighlightColor.PerformClick()
+                                                   frm.OPT_GridHeaderColor.Checked = True
+                                                   WorkspaceDisplayTests.AnswerColor(Drawing.Color.Plum)
+                                                   frm.BTN_SetGridHeaderColor.PerformClick()
+                                                   frm.BTN_OK.PerformClick()
+                                               End Sub)
+        FORMMDI.MNU_ViewModelData()
+        FORMMDI.SetActiveForm(FORMInput)
+        Assert.Empty(Dialogs.Messages)
+        Dim Grid As RENVEVIAGrid = FORMInput.GRD_PipeInput
+        Dim Length As Integer = ColumnOf(Grid, "Length")
+        Assert.Equal({"120", "95", "30"}, Enumerable.Range(1, 3).Select(Function(r) Grid.TextMatrix(r, Length)))
+        Assert.Equal({Drawing.Color.White, Drawing.Color.Orange, Drawing.Color.White}, Enumerable.Range(1, 3).Select(Function(r) GetGridCellColor(Grid, r, Length)))
+        Assert.Equal(Drawing.Color.White, GetGridCellColor(Grid, 2, ColumnOf(Grid, "Hydraulic Diameter")))
+        Assert.Equal(Drawing.Color.Plum, GetGridCellColor(Grid, 0, Length))
+    End Sub
+
+    ' BuildModelDataLine with a check valve of K 2 (set in its window) as J2, Number of Design
+    ' Alerts ticked for the valves: each cell under its own header, the valve's alert count 0,
+    ' K Constant and 3.5, the check valve's K Constant and 2.
+    <Fact>
+    Public Sub ModelDataRowsOfTheCheckValveAndAValveWithItsAlertCount()
+        BuildModelDataLine(JunctionTypeEnum.CHECK_VALVE)
+        SolverTests.SetInWindow(Of CheckValveForm)(JctIndexFromTag(2), Sub(f)
+                                                                           f.OPT_Loss_KConstant.Checked = True
+                                                                           f.TXT_Loss.Text = "2"
+                                                                           f.BTN_OK.PerformClick()
+                                                                       End Sub)
+        Dialogs.Answer(Of InputPreferenceForm)(Sub(frm)
+                                                   frm.CMB_JunctionTypes.SelectedIndex = frm.CMB_JunctionTypes.AFTListGetIndex(JunctionTypeEnum.VALVE)
+                                                   Tick(frm.LST_JctInputs, "Number of Design Alerts")
+                                                   frm.BTN_OK.PerformClick()
+                                               End Sub)
+        FORMMDI.MNU_ViewModelData()
+        FORMMDI.SetActiveForm(FORMInput)
+        Assert.Empty(Dialogs.Messages)
+        Dim GridOf = Function(JctType As JunctionTypeEnum) FORMInput.GRDLST_JunctionInput.Single(Function(g) CInt(g.Parent.Tag) = JctType)
+        Assert.Equal({"0", "K Constant", "3.5"}, Cells(GridOf(JunctionTypeEnum.VALVE), 1, "Design Alerts", "Loss Model", "Loss Factor"))
+        Assert.Equal({"K Constant", "2"}, Cells(GridOf(JunctionTypeEnum.CHECK_VALVE), 1, "Loss Model", "Loss Value"))
+    End Sub
+
+    ' The Visual Report of the solved two-pressure model with the pipes' and junctions' first two
+    ' results ticked: each label holds its lines one under the other, as tall as its lines.
+    <Fact>
+    Public Sub VisualReportLabelsShowOneParameterALine()
+        BuildTwoPressureModel()
+        FORMMDI.MNU_AnalysisRun()
+        Dialogs.Answer(Of VisualOptionsForm)(Sub(f)
+                                                 For Each List As CheckedListBox In {f.LST_PipeResults, f.LST_JctResults}
+                                                     List.SetItemChecked(0, True)
+                                                     List.SetItemChecked(1, True)
+                                                 Next
+                                                 f.BTN_Show.PerformClick()
+                                             End Sub)
+        FORMMDI.MNU_ViewVisualReport()
+        Assert.Empty(Dialogs.Messages)
+        For Each Label As AFTDiagramLabel In {FORMVisual.LBL_ObjText(PipeObj(1).VRIndex), FORMVisual.LBL_ObjText(JctObj(1).VRIndex)}
+            Dim Lines As Integer = Label.Text.Split({vbNewLine}, StringSplitOptions.None).Length
+            Assert.True(Lines >= 3, Label.Text)
+            Assert.InRange(Label.Height, Lines * Label.Font.GetHeight() * 0.9, Lines * Label.Font.GetHeight() * 1.2)
+        Next
+    End Sub
+
 End Class

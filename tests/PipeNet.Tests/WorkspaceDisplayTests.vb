@@ -109,7 +109,7 @@ Public Class WorkspaceDisplayTests
     End Sub
 
     ' Chooses Colour in the next colour dialog, as the user does in it.
-    Private Shared Sub AnswerColor(ByVal Colour As Drawing.Color)
+    Friend Shared Sub AnswerColor(ByVal Colour As Drawing.Color)
         Dim Poll As New Timer With {.Interval = 20}
         AddHandler Poll.Tick, Sub()
                                   For Each f As Form In Application.OpenForms
