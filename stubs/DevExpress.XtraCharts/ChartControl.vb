@@ -218,7 +218,6 @@ Namespace DevExpress.XtraCharts
         ' ---- painting ----
 
         Protected Overrides Sub OnPaint(e As PaintEventArgs)
-            MyBase.OnPaint(e)
             If mInit Then Return
             Dim g = e.Graphics
             g.Clear(BackColor)
@@ -275,6 +274,8 @@ Namespace DevExpress.XtraCharts
                     g.DrawRectangle(p, 0, 0, Width - 1, Height - 1)
                 End Using
             End If
+            ' Paint is raised after the chart is drawn, so that what its handlers draw lies over it.
+            MyBase.OnPaint(e)
         End Sub
 
         Private Function LegendTextOf(s As Series) As String
