@@ -602,7 +602,7 @@ Partial Friend Class GraphForm
                 For p As Integer = 0 To GRA_Data.Series(s).Points.Count - 1
                     Dim sp As DevExpress.XtraCharts.SeriesPoint = GRA_Data.Series(s).Points(p)
                     If sp.IsEmpty Then Continue For
-                    Dim c As DevExpress.XtraCharts.ControlCoordinates = CType(GRA_Data.Diagram, DevExpress.XtraCharts.XYDiagram2D).DiagramToPoint(sp.NumericalArgument, sp.Values(0))
+                    Dim c As DevExpress.XtraCharts.ControlCoordinates = CType(GRA_Data.Diagram, DevExpress.XtraCharts.XYDiagram2D).DiagramToPoint(sp.NumericalArgument, sp.Values(0), GraphAxisX, If(CObj(GRA_Data.Series(s).View).AxisY, GraphAxisY))
                     If c.Visibility = DevExpress.Utils.DefaultBoolean.True Then JCTrects.Add(New Jrect With {.rect = New Rectangle(c.Point.X - 4, c.Point.Y - 4, 9, 9), .text = "", .point = New SeriesAndPointIndex(s, p, 0)})
                 Next
             Next

@@ -451,19 +451,25 @@ Public Class GraphResultsTests
 
     ' Profile of pipes 2 and 3 (500 ft each, J1 14.8 to J2 14.7 psia; laminar isothermal air,
     ' so p^2 falls evenly along the path: J3 at 500 ft is sqrt((14.8^2 + 14.7^2) / 2) = 14.7501
-    ' psia) with Tools > Hot Spot on Graph checked and the main window made wider (the graph drawn
-    ' anew, wider): the pointer moved once onto the point at J3 shows the point's values above it.
+    ' psia), and the same on a secondary Y axis (Add, Insert Secondary Y), drawn over its own
+    ' range, 14.70 to 14.80 psia, with Tools > Hot Spot on Graph checked and the main window made
+    ' wider (the graph drawn anew, wider): the pointer moved once onto the secondary line's point
+    ' at J3 shows the point's values above it.
     <Fact>
     Public Sub HotSpotOnGraphShowsThePointUnderThePointer()
         RunBranchPath()
         ProfileOf(1, 2)
+        With FORMGraphData.tvw_ProfileParameters
+            .tvw_Params.FocusedNode = .tvw_Params.Nodes(0)
+            .mAddInsertSecondaryY.PerformClick()
+        End With
         FORMGraphData.btn_Apply.PerformClick()
         FORMMenus.tb_GR_HotSpot.PerformClick()
         Dim Chart As DevExpress.XtraCharts.ChartControl = FORMGraph.GRA_Data
         Chart.Refresh()
         FORMMDI.Width = 1200
         Chart.Refresh()
-        Dim J3 As Drawing.Point = CType(Chart.Diagram, DevExpress.XtraCharts.XYDiagram2D).DiagramToPoint(500, 14.7501).Point
+        Dim J3 As Drawing.Point = CType(Chart.Diagram, DevExpress.XtraCharts.XYDiagram2D).DiagramToPoint(500, 14.7501, FORMGraph.GraphAxisX, FORMGraph.GraphAxisY2).Point
         GetType(Control).GetMethod("OnMouseMove", Hidden).Invoke(Chart, {New MouseEventArgs(MouseButtons.None, 0, J3.X, J3.Y, 0)})
         Dim Tip As String = CStr(GetType(C1.Win.C1SuperTooltip.C1SuperTooltip).GetField("_shownText", Hidden).GetValue(FORMGraph.tt_graph))
         Assert.Equal("Pressure Static|Flow Length (feet)     : 500.00|Pressure Static (psia) : 14.75", Replace(Replace(Tip, ChrW(160), " "), vbCrLf, "|"))
