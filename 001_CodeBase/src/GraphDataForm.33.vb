@@ -86,12 +86,13 @@ Partial Friend Class GraphDataForm
                     ' padding 3 and 3, it is 341.
                     controlBottom = tab_Specs.SelectedTabPage.Top + pnlCurrent.Height + tab_Specs.SelectedTabPage.Padding.Top + tab_Specs.SelectedTabPage.Padding.Bottom + 10
                     If Enabled = True Then
-                        ' With the 42 px bottom bar, content that doesn't fit gets the full height
-                        ' and the bar stays at 42. Otherwise the tab shrinks to the content and
-                        ' the bar takes the rest: a 500 px form with controlBottom 341 gives a tab
-                        ' height of 343 and a bar of 159.
+                        ' With the 42 px bottom bar, content that doesn't fit gets the height down
+                        ' to the bar (the tab stands at its Top, 8) and the bar stays at 42; the
+                        ' page scrolls the rest into view. Otherwise the tab shrinks to the content
+                        ' and the bar takes the rest: a 500 px form with controlBottom 341 gives a
+                        ' tab height of 343 and a bar of 159.
                         If controlBottom > Me.Height - 42 Then 'Controls are taller than form so show all the controls
-                            height = Me.Height - 42 + 2
+                            height = Me.Height - 42 + 2 - tab_Specs.Top
                             pnlBottom.Height = 42
                         Else
                             height = controlBottom + 2

@@ -420,9 +420,10 @@ Public Class GraphResultsTests
         Assert.Equal("1" & vbTab & "Pipe", List.GetItemText(List.Items(List.IndexFromPoint(4, List.ItemHeight \ 2))))
     End Sub
 
-    ' Profile of pipe 1: the tree's row clicked and kPa picked in its Units cell. The row keeps
-    ' its white back and its text is drawn dark on it (the tree turns the focused row's colours
-    ' off), as a screen copy of the Units cell shows, the window made tall enough to show it.
+    ' Profile of pipe 1 in the main window of its default size: the Profile tab scrolled to its
+    ' end, the tree's row clicked and kPa picked in its Units cell. The cell lies whole above the
+    ' Generate panel, the row keeps its white back and its text is drawn dark on it (the tree
+    ' turns the focused row's colours off), as a screen copy of the Units cell shows.
     <Fact>
     Public Sub PickedParameterRowIsDrawnWithItsText()
         BuildTwoPressureModel()
@@ -430,15 +431,16 @@ Public Class GraphResultsTests
         ProfileOf(0)
         With FORMGraphData.tvw_ProfileParameters
             Dim Tree As DevExpress.XtraTreeList.TreeList = .tvw_Params
+            FORMGraphData.tab_Profile.AutoScrollPosition = New Drawing.Point(0, FORMGraphData.tab_Profile.VerticalScroll.Maximum)
             Tree.FocusedNode = Tree.Nodes(0)
             GetType(DevExpress.XtraTreeList.TreeList).GetMethod("ShowEditorAt", Hidden).Invoke(Tree, {Tree.Nodes(0), .clUnitsDisp})
             Dim Editor As ComboBox = CType(Tree.ActiveEditor, ComboBox)
             Editor.SelectedIndex = Editor.Items.Cast(Of Object).ToList().FindIndex(Function(i) Editor.GetItemText(i) = "kPa")
             Tree.CloseEditor()
-            FORMMDI.Height = 1000
             Application.DoEvents()
             Tree.Refresh()
             Dim Cell As Drawing.Rectangle = Tree.RectangleToScreen(Tree.ViewInfo.RowsInfo(0).Cells.Single(Function(c) c.Column Is .clUnitsDisp).Bounds)
+            Assert.Same(FORMGraphData.tab_Specs, FORMGraphData.GetChildAtPoint(FORMGraphData.PointToClient(New Drawing.Point(Cell.Left, Cell.Bottom - 1))))
             Using Shot As New Drawing.Bitmap(Cell.Width, Cell.Height)
                 Drawing.Graphics.FromImage(Shot).CopyFromScreen(Cell.Location, Drawing.Point.Empty, Cell.Size)
                 Dim Shades As List(Of Single) = (From x In Enumerable.Range(0, Cell.Width) From y In Enumerable.Range(0, Cell.Height) Select Shot.GetPixel(x, y).GetBrightness()).ToList()
