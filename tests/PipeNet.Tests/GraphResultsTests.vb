@@ -420,9 +420,10 @@ Public Class GraphResultsTests
         Assert.Equal("1" & vbTab & "Pipe", List.GetItemText(List.Items(List.IndexFromPoint(4, List.ItemHeight \ 2))))
     End Sub
 
-    ' Profile of pipe 1: the tree's row clicked and kPa picked in its Units cell. The row keeps
-    ' its white back and its text is drawn dark on it (the tree turns the focused row's colours
-    ' off), as a screen copy of the Units cell shows, the window made tall enough to show it.
+    ' Profile of pipe 1 in the main window of its default size: the Profile tab scrolled to its
+    ' end, the tree's row clicked and kPa picked in its Units cell. The cell lies whole above the
+    ' Generate panel, the row keeps its white back and its text is drawn dark on it (the tree
+    ' turns the focused row's colours off), as a screen copy of the Units cell shows.
     <Fact>
     Public Sub PickedParameterRowIsDrawnWithItsText()
         BuildTwoPressureModel()
@@ -430,15 +431,16 @@ Public Class GraphResultsTests
         ProfileOf(0)
         With FORMGraphData.tvw_ProfileParameters
             Dim Tree As DevExpress.XtraTreeList.TreeList = .tvw_Params
+            FORMGraphData.tab_Profile.AutoScrollPosition = New Drawing.Point(0, FORMGraphData.tab_Profile.VerticalScroll.Maximum)
             Tree.FocusedNode = Tree.Nodes(0)
             GetType(DevExpress.XtraTreeList.TreeList).GetMethod("ShowEditorAt", Hidden).Invoke(Tree, {Tree.Nodes(0), .clUnitsDisp})
             Dim Editor As ComboBox = CType(Tree.ActiveEditor, ComboBox)
             Editor.SelectedIndex = Editor.Items.Cast(Of Object).ToList().FindIndex(Function(i) Editor.GetItemText(i) = "kPa")
             Tree.CloseEditor()
-            FORMMDI.Height = 1000
             Application.DoEvents()
             Tree.Refresh()
             Dim Cell As Drawing.Rectangle = Tree.RectangleToScreen(Tree.ViewInfo.RowsInfo(0).Cells.Single(Function(c) c.Column Is .clUnitsDisp).Bounds)
+            Assert.Same(FORMGraphData.tab_Specs, FORMGraphData.GetChildAtPoint(FORMGraphData.PointToClient(New Drawing.Point(Cell.Left, Cell.Bottom - 1))))
             Using Shot As New Drawing.Bitmap(Cell.Width, Cell.Height)
                 Drawing.Graphics.FromImage(Shot).CopyFromScreen(Cell.Location, Drawing.Point.Empty, Cell.Size)
                 Dim Shades As List(Of Single) = (From x In Enumerable.Range(0, Cell.Width) From y In Enumerable.Range(0, Cell.Height) Select Shot.GetPixel(x, y).GetBrightness()).ToList()
@@ -451,21 +453,26 @@ Public Class GraphResultsTests
 
     ' Profile of pipes 2 and 3 (500 ft each, J1 14.8 to J2 14.7 psia; laminar isothermal air,
     ' so p^2 falls evenly along the path: J3 at 500 ft is sqrt((14.8^2 + 14.7^2) / 2) = 14.7501
-    ' psia) with Tools > Hot Spot on Graph checked: the pointer moved over the graph onto the
-    ' point at J3 shows the point's values above it.
+    ' psia), and the same on a secondary Y axis (Add, Insert Secondary Y), drawn over its own
+    ' range, 14.70 to 14.80 psia, with Tools > Hot Spot on Graph checked and the main window made
+    ' wider (the graph drawn anew, wider): the pointer moved once onto the secondary line's point
+    ' at J3 shows the point's values above it.
     <Fact>
     Public Sub HotSpotOnGraphShowsThePointUnderThePointer()
         RunBranchPath()
         ProfileOf(1, 2)
+        With FORMGraphData.tvw_ProfileParameters
+            .tvw_Params.FocusedNode = .tvw_Params.Nodes(0)
+            .mAddInsertSecondaryY.PerformClick()
+        End With
         FORMGraphData.btn_Apply.PerformClick()
         FORMMenus.tb_GR_HotSpot.PerformClick()
         Dim Chart As DevExpress.XtraCharts.ChartControl = FORMGraph.GRA_Data
         Chart.Refresh()
-        Dim J3 As Drawing.Point = CType(Chart.Diagram, DevExpress.XtraCharts.XYDiagram2D).DiagramToPoint(500, 14.7501).Point
-        For Each Pointer As Drawing.Point In {New Drawing.Point(J3.X, J3.Y + 40), J3}
-            GetType(Control).GetMethod("OnMouseMove", Hidden).Invoke(Chart, {New MouseEventArgs(MouseButtons.None, 0, Pointer.X, Pointer.Y, 0)})
-            Chart.Update()
-        Next
+        FORMMDI.Width = 1200
+        Chart.Refresh()
+        Dim J3 As Drawing.Point = CType(Chart.Diagram, DevExpress.XtraCharts.XYDiagram2D).DiagramToPoint(500, 14.7501, FORMGraph.GraphAxisX, FORMGraph.GraphAxisY2).Point
+        GetType(Control).GetMethod("OnMouseMove", Hidden).Invoke(Chart, {New MouseEventArgs(MouseButtons.None, 0, J3.X, J3.Y, 0)})
         Dim Tip As String = CStr(GetType(C1.Win.C1SuperTooltip.C1SuperTooltip).GetField("_shownText", Hidden).GetValue(FORMGraph.tt_graph))
         Assert.Equal("Pressure Static|Flow Length (feet)     : 500.00|Pressure Static (psia) : 14.75", Replace(Replace(Tip, ChrW(160), " "), vbCrLf, "|"))
     End Sub
