@@ -189,6 +189,8 @@ Friend Class PrintPreviewForm
 
         If Dlg.ShowDialog = Windows.Forms.DialogResult.OK Then
             PrintDocument.PrinterSettings = Dlg.PrinterSettings
+            ' Mono's preview leaves its own controller on the document.
+            PrintDocument.PrintController = New PrinterController
             PrintDocument.Print()
         End If
 
@@ -225,5 +227,22 @@ Friend Class PrintPreviewForm
     End Sub
 
 #End Region
+
+    ''' <summary>
+    ''' Prints the pages on the printer. Mono's printer graphics set text in points whatever the page
+    ''' unit, and keep one graphics for all pages: each page is drawn in points scaled to the
+    ''' hundredths of an inch it is laid out in.
+    ''' </summary>
+    Private Class PrinterController
+        Inherits Printing.StandardPrintController
+
+        Public Overrides Function OnStartPage(ByVal document As Printing.PrintDocument, ByVal e As Printing.PrintPageEventArgs) As System.Drawing.Graphics
+            Dim g As System.Drawing.Graphics = MyBase.OnStartPage(document, e)
+            g.ResetTransform()
+            g.PageUnit = GraphicsUnit.Point
+            g.ScaleTransform(0.72F, 0.72F)
+            Return g
+        End Function
+    End Class
 
 End Class

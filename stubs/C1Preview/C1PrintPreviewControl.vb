@@ -82,6 +82,24 @@ Namespace C1.Win.C1Preview
             Return True
         End Function
 
+        ' Mono's preview draws each page on a sheet of the paper's upright size: while it draws, a
+        ' landscape page is handed over as upright paper of the turned size, with its margins kept.
+        Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
+            If Document IsNot Nothing Then AddHandler Document.QueryPageSettings, AddressOf TurnLandscape
+            Try
+                MyBase.OnPaint(e)
+            Finally
+                If Document IsNot Nothing Then RemoveHandler Document.QueryPageSettings, AddressOf TurnLandscape
+            End Try
+        End Sub
+
+        Private Sub TurnLandscape(ByVal sender As Object, ByVal e As QueryPageSettingsEventArgs)
+            If Not e.PageSettings.Landscape Then Return
+            Dim Paper As PaperSize = e.PageSettings.PaperSize
+            e.PageSettings.Landscape = False
+            e.PageSettings.PaperSize = New PaperSize(Paper.PaperName, Paper.Height, Paper.Width)
+        End Sub
+
         Public Sub BeginInit() Implements ISupportInitialize.BeginInit
         End Sub
 
@@ -288,7 +306,11 @@ Namespace C1.Win.C1Preview
             If doc Is Nothing Then Return
             _pane.Run("Print", Sub()
                                    Using dlg As New PrintDialog With {.Document = doc, .UseEXDialog = True}
-                                       If dlg.ShowDialog(FindForm()) = DialogResult.OK Then doc.Print()
+                                       If dlg.ShowDialog(FindForm()) = DialogResult.OK Then
+                                           ' Mono's preview leaves its own controller on the document.
+                                           doc.PrintController = New PrinterController
+                                           doc.Print()
+                                       End If
                                    End Using
                                End Sub)
         End Sub
@@ -320,6 +342,21 @@ Namespace C1.Win.C1Preview
 
         Public Sub EndInit() Implements ISupportInitialize.EndInit
         End Sub
+
+        ' Prints the pages on the printer. Mono's printer graphics set text in points whatever the page
+        ' unit, and keep one graphics for all pages: each page is drawn in points scaled to the
+        ' hundredths of an inch it is laid out in.
+        Private Class PrinterController
+            Inherits StandardPrintController
+
+            Public Overrides Function OnStartPage(ByVal document As PrintDocument, ByVal e As PrintPageEventArgs) As Graphics
+                Dim g As Graphics = MyBase.OnStartPage(document, e)
+                g.ResetTransform()
+                g.PageUnit = GraphicsUnit.Point
+                g.ScaleTransform(0.72F, 0.72F)
+                Return g
+            End Function
+        End Class
     End Class
 
 End Namespace

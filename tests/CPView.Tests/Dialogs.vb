@@ -43,6 +43,11 @@ Friend NotInheritable Class Dialogs
             End Sub)
     End Sub
 
+    ''' <summary>Answers the next print dialog with OK, on the printer it shows (the default).</summary>
+    Friend Shared Sub AnswerPrint()
+        Add(Function(f) TypeOf FileDialogOf(f) Is PrintDialog, Sub(f) f.AcceptButton.PerformClick())
+    End Sub
+
     ''' <summary>
     ''' Disposes the answered windows, as their callers leave them to the finalizer, which under
     ''' Mono fails once their owner is gone.

@@ -368,23 +368,33 @@ Public Class JobTests
         Assert.InRange(Number(Result(propertyEnum.propertyDensity, 1)), 0.0865, 0.0872)
     End Sub
 
+    ' Print Content of water at 100 deg. C, sections on new pages: the preview shows the input data
+    ' and the results on a page each, and its Print writes them to the PDF queue, the saturation
+    ' pressure as the grid shows it (IAPWS-IF97: 101.418 kPa, 14.709 psia).
     <Fact>
-    Public Sub PrintContentLaysOutPagesForThePreview()
-        Dim Doc As Drawing.Printing.PrintDocument = Nothing
+    Public Sub PrintContentShowsItsPagesAndPrintsThem()
+        Dim Shown As Integer
         CalculateWaterAt100C()
+        Dim Pressure As String = Result(propertyEnum.propertyPressure, 1)
+        Dim Before As String() = PrintedFiles()
         Dialogs.Answer(Of PrintFormatForm)(Sub(frm)
                                                frm.CHK_NewPage.Checked = True
                                                frm.BTN_OK.PerformClick()
                                            End Sub)
         Dialogs.Answer(Of PrintPreviewForm)(Sub(frm)
-                                                Doc = frm.PVW_PrintPreview.Document
+                                                Shown = PreviewPages(frm.PVW_PrintPreview)
+                                                Dialogs.AnswerPrint()
+                                                frm.BTN_Print.PerformClick()
                                                 ' Closed as by its button, which is off while the preview is drawn.
                                                 frm.DialogResult = DialogResult.Cancel
                                             End Sub)
         MainForm.MNU_File_PrintContent.PerformClick()
         Assert.True(MainForm.PrintSectionsOnNewPages)
-        ' Input data and results, each on its own page.
-        Assert.Equal(2, RenderPages(Doc))
+        Dim Pages As String() = PrintedPages(Before)
+        Assert.Equal(2, Shown)
+        Assert.Equal(2, Pages.Length)
+        Assert.InRange(Number(Pressure), 14.709 * 0.998, 14.709 * 1.002)
+        Assert.Contains(Pressure, Pages(1))
     End Sub
 
     <Fact>
@@ -493,7 +503,7 @@ Public Class JobTests
                 ' Mono's clipboard tells that it holds an image but gives none back.
                 Copied = Clipboard.ContainsImage()
                 Dialogs.Answer(Of PrintPreviewForm)(Sub(p)
-                                                        Pages = RenderPages(p.PVW_PrintPreview.Document)
+                                                        Pages = PreviewPages(p.PVW_PrintPreview)
                                                         p.DialogResult = DialogResult.Cancel
                                                     End Sub)
                 frm.BTN_Print.PerformClick()

@@ -130,25 +130,35 @@ Friend Module Viewer
         Return CStr(MainForm.GRD_Output(Row, Point).Value)
     End Function
 
+    ' cups-pdf writes each job of the PDF queue to the folder PDF in the user's home.
+    Private ReadOnly PdfFolder As String = IO.Directory.CreateDirectory(IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), "PDF")).FullName
+
+    ''' <summary>The pages the preview control draws, which Mono keeps once it has painted them.</summary>
+    Friend Function PreviewPages(ByVal Preview As PrintPreviewControl) As Integer
+        Preview.Refresh()
+        Return CType(GetType(PrintPreviewControl).GetField("page_infos", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Preview), Array).Length
+    End Function
+
+    Friend Function PrintedFiles() As String()
+        Return IO.Directory.GetFiles(PdfFolder, "*.pdf")
+    End Function
+
     ''' <summary>
-    ''' The pages a print controller would draw from Doc, drawn on a bitmap instead: Mono's preview
-    ''' and printing need an installed printer.
+    ''' The text of each page of the PDF the queue writes after the files Before, whole once
+    ''' pdftotext reads it.
     ''' </summary>
-    Friend Function RenderPages(ByVal Doc As Drawing.Printing.PrintDocument) As Integer
-        Dim Hidden As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
-        Dim Kind As Type = GetType(Drawing.Printing.PrintDocument)
-        Dim Pages As Integer
-        Dim PageArgs As Drawing.Printing.PrintPageEventArgs
-        Kind.GetMethod("OnBeginPrint", Hidden).Invoke(Doc, {New Drawing.Printing.PrintEventArgs()})
-        Using Page As New Drawing.Bitmap(850, 1100), Canvas As Drawing.Graphics = Drawing.Graphics.FromImage(Page)
-            Do
-                PageArgs = New Drawing.Printing.PrintPageEventArgs(Canvas, New Drawing.Rectangle(50, 50, 750, 1000),
-                                                                   New Drawing.Rectangle(0, 0, 850, 1100), Doc.DefaultPageSettings)
-                Kind.GetMethod("OnPrintPage", Hidden).Invoke(Doc, {PageArgs})
-                Pages += 1
-            Loop While PageArgs.HasMorePages AndAlso Pages < 20
-        End Using
-        Return Pages
+    Friend Function PrintedPages(ByVal Before As String()) As String()
+        For Wait As Integer = 1 To 120
+            Threading.Thread.Sleep(500)
+            Dim Pdf As String = PrintedFiles().Except(Before).FirstOrDefault()
+            If Pdf Is Nothing Then Continue For
+            Using p As Process = Process.Start(New ProcessStartInfo("pdftotext", """" & Pdf & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True, .StandardOutputEncoding = System.Text.Encoding.UTF8})
+                Dim Text As String = p.StandardOutput.ReadToEnd()
+                p.WaitForExit()
+                If p.ExitCode = 0 Then Return Text.Split(ChrW(12)).Reverse().Skip(1).Reverse().ToArray()
+            End Using
+        Next
+        Return {}
     End Function
 
 End Module
