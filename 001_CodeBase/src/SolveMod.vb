@@ -1869,6 +1869,7 @@ Module SolveMod
             End If
         Next n
 
+        Dim LastStep(NumEqn) As Double
         RelTolP = SolutionData.RelPressure
         If RelTolP <= 0 Then RelTolP = 0.00001
         RelTolF = SolutionData.RelFlow
@@ -1962,6 +1963,18 @@ Module SolveMod
                 End If
             Next n
 
+            'a free node fed by a choked pipe, asking for more flow than it passes, whose balance no
+            'pressure moves (a fixed flow past the pipe's choked flow), has no solution
+            For e = 1 To NumElems
+                If ElemKind(e) = 1 AndAlso ElemChoked(e) AndAlso StaticChange = 0 Then
+                    Dim Dn As Integer = If(Flow(e) >= 0, ElemTo(e), ElemFrom(e))
+                    If NodeEqn(Dn) > 0 AndAlso Res(NodeEqn(Dn)) < 0 AndAlso Enumerable.Range(1, NumEqn).All(Function(k) Jac(NodeEqn(Dn), k) = 0) Then
+                        SolverError = SolverErrorEnum.NOT_CONVERGED
+                        Exit Sub
+                    End If
+                End If
+            Next e
+
             'Newton step J dP = -Res
             MaxRelDP = 0
             MaxRelDPNode = 0
@@ -2005,17 +2018,20 @@ Module SolveMod
                         If NodeEqn(Dn) > 0 And Gap > 0 And Rise > 0.5 * Gap Then Damp = Math.Min(Damp, 0.5 * Gap / Rise)
                     End If
                 Next e
-                'an imbalance that changed sign without getting smaller swings about a dead end
-                '(a square-root flow law there): the step is halved
+                'an imbalance outside the flow tolerance that changed sign without getting smaller swings
+                'about a dead end (a square-root flow law there, or a pipe choked on both sides of it): the
+                'node steps at most half its last step, between whose ends it balances
                 If PrevRes IsNot Nothing Then
-                    For i = 1 To NumEqn
-                        If Res(i) * PrevRes(i) < 0 And Math.Abs(Res(i)) >= Math.Abs(PrevRes(i)) Then Damp = Math.Min(Damp, 0.5)
-                    Next i
+                    For n = 1 To NumNodes
+                        i = NodeEqn(n)
+                        If i > 0 AndAlso Res(i) * PrevRes(i) < 0 And Math.Abs(Res(i)) >= Math.Abs(PrevRes(i)) And Math.Abs(Res(i)) > Math.Max(RelTolF * NodeThru(n) / 2, 0.0000000001) AndAlso Math.Abs(Damp * dP(i)) > 0.5 * Math.Abs(LastStep(i)) Then Damp = 0.5 * Math.Abs(LastStep(i) / dP(i))
+                    Next n
                 End If
                 PrevRes = Res
                 For n = 1 To NumNodes
                     If NodeEqn(n) > 0 Then
                         Dim Change As Double = Damp * dP(NodeEqn(n))
+                        LastStep(NodeEqn(n)) = Change
                         If Math.Abs(Change) / NodeP(n) > MaxRelDP Then
                             MaxRelDP = Math.Abs(Change) / NodeP(n)
                             MaxRelDPNode = n

@@ -1052,4 +1052,83 @@ Public Class SolverTests
         Next Reversed
     End Sub
 
+    ' Compressor J2 on the curve 8 - 120 mdot^2 psid (the points (0, 8), (0.1, 6.8), (0.2, 3.2))
+    ' between pipes of 1 ft x 0.1 ft, J1 at 14.7 and J3 at 24 psia, above its shut-off rise: it
+    ' is held closed and each pipe's free end is a dead end, whose Newton step from a choked flow
+    ' swung 11.2 <-> 16.9 psia about J1's 14.7 to the iteration limit. Hand: no flow, J2 14.7 ->
+    ' 24 psia.
+    <Fact>
+    Public Sub ClosedCompressorBetweenShortPipesConverges()
+        Dim j As Integer = BuildJunctionModel(JunctionTypeEnum.PUMP, 1)
+        JctObj(JctIndexFromTag(1)).JPresKnown.Pressure = 14.7
+        JctObj(JctIndexFromTag(3)).JPresKnown.Pressure = 24
+        For p As Integer = 1 To 2
+            PipeObj(p).ClearAllLengthSegments() : PipeObj(p).AddLengthSegment(1) : PipeObj(p).IsPipeDefined(True)
+        Next
+        SolutionData.MaxIterations = 500
+        SolverEntryTests.SetCurveInWindow(Of PumpForm)(j, Sub(f)
+                                                             f.BTN_PumpConfig.PerformClick()
+                                                             f.BTN_OK.PerformClick()
+                                                         End Sub, {New String() {"0", "8"}, New String() {"0.1", "6.8"}, New String() {"0.2", "3.2"}}, {"Pressure", "psid"})
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(PipeResults(1).Mdot, -0.000001, 0.000001)
+        Assert.InRange(PipeResults(2).Mdot, -0.000001, 0.000001)
+        Assert.InRange(JctResults(j).PStagIn, 14.7 - 0.001, 14.7 + 0.001)
+        Assert.InRange(JctResults(j).PStagOut, 24 - 0.001, 24 + 0.001)
+    End Sub
+
+    ' Graph Results' compressor vs. system curve of compressor J2 (8 - mdot^2 psid, the points (0,
+    ' 8), (1, 7), (2, 4)) between pipes of 800 ft x 0.25 ft from J1 (14.7 psia, 70 deg. F) to J3
+    ' (19 psia), by the Length March, over 0.2 to 2.6 lbm/s in 13 points, each a run at that fixed
+    ' flow. Hand, Fanno flow marched with f by Colebrook at each point (Sutherland's viscosity),
+    ' pipe 2 from the compressor's isentropic outlet temperature: pipe 1 chokes at 0.47158 lbm/s,
+    ' so the third point (0.6) has no solution and ends the curve (it iterated to the limit); the
+    ' rise needed is 14.7 -> 13.18718 ... 20.23792 = 7.05074 psid at 0.2 and 8.21165 ... 23.86618
+    ' = 15.65453 psid at 0.4 lbm/s (the program's two-segment march: 15.6037). The run at the
+    ' operating point: 0.232168 lbm/s.
+    <Fact>
+    Public Sub SystemCurveEndsAtAFlowPastThePipesChokedFlow()
+        Dim j As Integer = BuildJunctionModel(JunctionTypeEnum.PUMP, 1)
+        For Each Jct As Single() In {New Single() {1, 14.7}, New Single() {3, 19}}
+            With JctObj(JctIndexFromTag(CInt(Jct(0))))
+                .JPresKnown.Pressure = Jct(1)
+                .JPresKnown.Temperature = 70
+                .IsJctDefined(False, False)
+            End With
+        Next
+        For p As Integer = 1 To 2
+            PipeObj(p).ClearAllLengthSegments() : PipeObj(p).AddLengthSegment(800) : PipeObj(p).ID = 0.25 : PipeObj(p).IsPipeDefined(True)
+        Next
+        SolutionData.MaxIterations = 500
+        SolverEntryTests.SetCurveInWindow(Of PumpForm)(j, Sub(f)
+                                                             f.BTN_PumpConfig.PerformClick()
+                                                             f.BTN_OK.PerformClick()
+                                                         End Sub, {New String() {"0", "8"}, New String() {"1", "7"}, New String() {"2", "4"}}, {"Pressure", "psid"})
+        RunBy(Function(f) f.OPT_SolutionMethod_LengthMarch)
+        Assert.InRange(PipeResults(1).Mdot, 0.232168 * 0.999, 0.232168 * 1.001)
+        FORMMDI.SetActiveForm(FormGraphTabber)
+        FORMMDIControls.tabTop.SelectedTabPage = FORMMDIControls.tbGraphList
+
+        With FORMGraphData
+            .tab_Specs.SelectedTabPage = .tab_PvS
+            .lst_PvSSinglePumps.SelectedIndex = 0
+            .opt_PvSFlowRangeUser.Checked = True
+            .txt_PvSFlowStart.Text = "0.2"
+            .txt_PvSFlowEnd.Text = "2.6"
+            .cmb_PvSDataPoints.SelectedIndex = .cmb_PvSDataPoints.FindStringExact("13")
+            .btn_Apply.PerformClick()
+        End With
+
+        Dim Message As String = Assert.Single(Dialogs.Messages)
+        Assert.StartsWith("The solution did not converge", Message)
+        Assert.DoesNotContain("500 iterations", Message)
+        Dim Curve As DevExpress.XtraCharts.Series = FORMGraph.GRA_Data.Series.Cast(Of DevExpress.XtraCharts.Series)().Single(Function(s) s.LegendText = "SYSTEM")
+        Assert.Equal({0.2, 0.4}, Curve.Points.Cast(Of DevExpress.XtraCharts.SeriesPoint)().Select(Function(p) Math.Round(p.NumericalArgument, 6)))
+        Assert.InRange(Curve.Points(0).Values(0), 7.05074 * 0.999, 7.05074 * 1.001)
+        Assert.InRange(Curve.Points(1).Values(0), 15.65453 * 0.995, 15.65453 * 1.005)
+    End Sub
+
 End Class
