@@ -656,7 +656,7 @@ Partial Module WORKMOD
                 If JSF.Cancelled = False Then
                     ' The window stores the pipe's length at elevation 0: its ends are set to its
                     ' junctions' elevations again, as after the junction window.
-                    If SpecWindowUsageFlag = specwinUsageEnum.specwinUsageNormal Then PipeObj(JSF.CurrentPipeIndex).SetEndElevationsToJcts()
+                    If SpecWindowUsageFlag = specwinUsageEnum.specwinUsageNormal Or SpecWindowUsageFlag = specwinUsageEnum.specwinUsageNormalNoJump Then PipeObj(JSF.CurrentPipeIndex).SetEndElevationsToJcts()
                     FORMWorkspace.WorkspacePipeIndex = 0
                     'following added 7/10/2008 to reset JctIndex to first jct because PipeSpecForm
                     'now has a jump to first junction button.

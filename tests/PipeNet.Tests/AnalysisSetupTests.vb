@@ -288,6 +288,41 @@ Public Class AnalysisSetupTests
         Assert.InRange(JctObj(JctIndexFromTag(3)).JPresKnown.PressureSolver, 14.85!, 14.865!)
     End Sub
 
+    ' J1 24 psia at 0 ft, J2 15 psia at 2500 ft (its window), 1800 ft of 0.12 ft pipe (A = 0.011310
+    ' ft2), air at 68 deg. F: pipe 1's window opened by a double-click on its goal row in Goal Seek
+    ' & Control and closed by its OK keeps its ends at the junctions' elevations (they were set to
+    ' 0). Hand, the isothermal law with the weight of the gas, P1^2 - P2^2 - 2 Pm rho_m g/gc dz =
+    ' G^2 R T/gc (f L/D + 2 ln(P1/P2)), mu 1.2185E-5 lbm/ft-s: 0.051672 lbm/s (Re 44990, f
+    ' 0.021392; level 0.058277).
+    <Fact>
+    Public Sub PipeWindowFromAGoalRowKeepsItsEndElevations()
+        BuildTwoPressureModel(24, 68, 1800, 0.12)
+        JctObj(JctIndexFromTag(2)).JPresKnown.Pressure = 15
+        SolverTests.SetInWindow(Of PressureJctForm)(JctIndexFromTag(2), Sub(f)
+                                                                          f.TXT_Elevation.Text = "2500"
+                                                                          Change_ComboBox_ListIndex(f.CMB_ElevationUnits, "feet", False, False, False)
+                                                                          f.BTN_OK.PerformClick()
+                                                                      End Sub)
+        ' Goal seek is a licensed module: the test starts behind its check, the goals ignored.
+        FORMMDI.gscAccess = gscAccessEnum.gscAccessIgnore
+        Dialogs.Answer(Of GSCForm)(
+            Sub(f)
+                f.TAB_Specs.SelectedTab = f.TAB_Goals
+                f.BTN_NewGoal.PerformClick()
+                f.GRD_Goals.Row = 1
+                GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.GRD_Goals, {EventArgs.Empty})
+                f.BTN_Cancel.PerformClick()
+            End Sub)
+        Dialogs.Answer(Of PipeForm)(Sub(f) f.BTN_OK.PerformClick())
+        FORMMDI.MNU_AnalysisGSC()
+
+        Assert.Equal(2500.0!, PipeObj(1).PipeElevationFeet(2))
+        FORMMDI.MNU_AnalysisRun()
+        Assert.Empty(Dialogs.Messages)
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(PipeResults(1).Mdot, 0.051672 * 0.999, 0.051672 * 1.001)
+    End Sub
+
     ' The two-pressure model's pipe carries the hand flow, 4.41E-4 lbm/sec, of air at about
     ' 0.0757 lbm/ft3 through 0.05 ft (0.0019635 ft2): 4.41E-4 / (0.0757 x 0.0019635) = 2.97 ft/s.
     ' A design alert of at most 1 ft/s velocity on the pipe is shown after a run, its inlet and
