@@ -201,6 +201,7 @@ Partial Friend Class CScenario
 		Call LoadCostSettingsDefaults(mvarParentCostSettings)
 		
 		Call IOFiles.Read_INI_SolutionPreferences(mvarParentSolutionCtrl)
+		Call IOFiles.Read_INI_AdvancedSolutionParameters(mvarParentSolutionCtrl)
         Call IOFiles.Read_INI_TransientControlPreferences(mvarParentTransientControlData)
 		Call IOFiles.Read_INI_GSCPreferences(mvarParentGSCCtrl)
 

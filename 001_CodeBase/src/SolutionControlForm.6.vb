@@ -81,7 +81,7 @@ Partial Friend Class SolutionControlForm
             .set_TextMatrix(0, 1, "Use" & vbNewLine & "Default")
             .set_TextMatrix(0, 2, "Value")
             ' The title row is made tall enough for the two-line "Use Default" heading.
-            .set_RowHeight(0, 450)
+            .set_RowHeight(0, 30)
 
             ' The two tabs fill the row across all three columns, leaving the checkbox and value
             ' cells empty.

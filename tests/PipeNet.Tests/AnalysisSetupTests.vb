@@ -399,18 +399,22 @@ Public Class AnalysisSetupTests
         Assert.Empty(Dialogs.Messages)
     End Sub
 
+    ' The Solution Control's page that holds the advanced parameters (Special Controls).
+    Private Shared Sub ShowAdvancedPage(ByVal frm As SolutionControlForm)
+        Dim Page As Control = frm.BTN_AdvSetAsDefault.Parent
+        While Not TypeOf Page Is TabPage
+            Page = Page.Parent
+        End While
+        frm.SSTab.SelectedTab = CType(Page, TabPage)
+    End Sub
+
     <Fact>
     Public Sub SolutionAdvancedSetAsDefaultWritesTheIni()
         BuildTwoPressureModel()
         Dim Before As String = IO.File.ReadAllText(INI_FileName)
         Dialogs.Answer(Of SolutionControlForm)(
             Sub(frm)
-                ' The button sits on the advanced tab.
-                Dim Page As Control = frm.BTN_AdvSetAsDefault.Parent
-                While Not TypeOf Page Is TabPage
-                    Page = Page.Parent
-                End While
-                frm.SSTab.SelectedTab = CType(Page, TabPage)
+                ShowAdvancedPage(frm)
                 frm.BTN_AdvSetAsDefault.PerformClick()
                 frm.BTN_Cancel.PerformClick()
             End Sub)
@@ -419,6 +423,52 @@ Public Class AnalysisSetupTests
         Assert.Single(Dialogs.Messages)
         Assert.DoesNotContain("[Advanced Solution Parameters]", Before)
         Assert.Contains("PressureMinAllowed= " & CDecimalWrite(ToSTR(SolutionData.PressureMinAllowed)), IO.File.ReadAllText(INI_FileName))
+    End Sub
+
+    ' The Advanced Parameter Settings grid (148 px high) shows its parameter rows under its
+    ' two-line heading of 30 px, at least five of its nine rows of 17 px (its heading of 450, a
+    ' height in twips, put the first row below the grid: none shown).
+    <Fact>
+    Public Sub SolutionAdvancedGridShowsItsParameterRows()
+        BuildTwoPressureModel()
+        Dim LastShown As Integer
+        Dialogs.Answer(Of SolutionControlForm)(
+            Sub(frm)
+                ShowAdvancedPage(frm)
+                LastShown = frm.GRD_AdvancedParams.BottomRow
+                frm.BTN_Cancel.PerformClick()
+            End Sub)
+        FORMMDI.MNU_AnalysisSolution()
+        Assert.InRange(LastShown, 5, 9)
+    End Sub
+
+    ' Relative Tolerance 0.004, Minimum Pressure Allowed 0.5 and Use Improved Stag/Static Method
+    ' Yes on the advanced page, Set as Default (Yes): File, New gives them to the new model (it
+    ' read only the main page's defaults: 0.001, 0.0001 and No).
+    <Fact>
+    Public Sub SolutionAdvancedDefaultsReachANewModel()
+        BuildTwoPressureModel()
+        Dialogs.Answer(Of SolutionControlForm)(
+            Sub(frm)
+                ShowAdvancedPage(frm)
+                With frm.GRD_AdvancedParams
+                    For Each Entry As String() In {New String() {"Relative Tolerance", "0.004"}, New String() {"Minimum Pressure Allowed", "0.5"}, New String() {"Use Improved Stag/Static Method", "Yes"}}
+                        Dim Row As Integer = .FindRow("  " & Entry(0), 1, 0, False, True)
+                        .Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpChecked, Row, 1) = C1.Win.C1FlexGrid.Classic.CellCheckedSettings.flexUnchecked
+                        .TextMatrix(Row, 2) = Entry(1)
+                    Next
+                End With
+                frm.BTN_AdvSetAsDefault.PerformClick()
+                frm.BTN_Cancel.PerformClick()
+            End Sub)
+        Dialogs.AnswerMessage(DialogResult.Yes)
+        FORMMDI.MNU_AnalysisSolution()
+        ModelSavedFlag = True
+        FORMMDI.MNU_FileNew()
+
+        Assert.Equal(0.004!, SolutionData.ResistanceTol)
+        Assert.Equal(0.5!, SolutionData.PressureMinAllowed)
+        Assert.True(SolutionData.UseImprovedStagStaticMethod)
     End Sub
 
     <Fact>
