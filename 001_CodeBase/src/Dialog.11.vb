@@ -273,6 +273,14 @@ Partial Module Dialog
         ErrMsg = ScenarioMgr.SetScenario(RefStr)
         If Len(ErrMsg) > 0 Then GoTo ReadError
 
+        ' Read once the objects are in, without the last model's label, colour map and preset
+        ' settings; a file without layers gets the base layer.
+        FORMMDI.displayStatus("Opening File - Layers")
+        Call LayerClearSettingsObjects()
+        Call NEWLoadHeadingData(FileNum, "[Layer]", Length, False, False, True)
+        If Length > 0 Then Call ReadAllLayers(FileNum, ErrMsg) Else Call InitializeLayers(False)
+        FORMMDI.WorkspaceLayers.LoadNodes()
+
         ErrMsg = "Reference Data"
         ErrorCode = 0
         Call LoadReference(FileNum, ErrorCode)

@@ -220,6 +220,9 @@ Partial Module Dialog
             COMPDATA.RawDataManager.WriteAllRawDataReferences(FileNum, True)
         End If
 
+        FORMMDI.displayStatus("Saving File - Layers")
+        SaveAllLayers(FileNum)
+
         SaveReferences(FileNum)
 
         ' The file is closed only when it was opened here.

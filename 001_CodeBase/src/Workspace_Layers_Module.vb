@@ -2572,9 +2572,9 @@ Module Workspace_Layers_Module
     ''' <summary>
     ''' Serilaize list of all layers and the objects
     ''' </summary>
-    ''' <param name="StreamWriter"></param>
+    ''' <param name="FileNum"></param>
     ''' <remarks></remarks>
-    Friend Sub SaveAllLayers(ByRef StreamWriter As System.IO.StreamWriter)
+    Friend Sub SaveAllLayers(ByRef FileNum As Integer)
         ' Writes the [Layer] section: the three tables, label settings per standard layer, color
         ' map settings per other layer, presets and global settings. The keys written here are the
         ' ones ReadAllLayers looks up.
@@ -2678,7 +2678,7 @@ Module Workspace_Layers_Module
             sb.AppendLine("")
             GlobalLayerSettings.WriteToFile(sb)
 
-            StreamWriter.WriteLine(sb.ToString)
+            PrintLine(FileNum, sb.ToString)
         Catch ex As Exception
             MsgBox(ex.ToString)
         End Try
