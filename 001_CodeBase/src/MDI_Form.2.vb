@@ -72,6 +72,8 @@ Partial Public Class MDI_Form
         Call InitializeProjectObjects()
         SetupNewProject()
         ScenarioMgrControl1.initialize()
+        ' The old model's label settings, colour maps and presets go with its layers, as on opening.
+        LayerClearSettingsObjects()
         InitializeLayers(True, False)
         WorkspaceLayers.AnimLayerVisibleCheck()
         ModelSavedFlag = True
