@@ -19,7 +19,11 @@ Partial Friend Class OutputForm
         mvarGridTagPipe = "Pipe Output"
         mvarGridTagJct = "Junction Output"
         mvarGridTagPipeHeatTransfer = "Pipe Heat Transfer"
+        mvarGridTagPipeTransient = "Pipe Transient"
+        mvarGridTagJctTransient = "Junction Transient"
+        mvarGridTagPipeMaxMinSummary = "Pipe Transient Max/Min"
         GRD_PipeOutput.Tag = GridTagPipe
+        GRD_TransientPipeOutput.Tag = GridTagPipeTransient : GRD_JunctionTransient.Tag = GridTagJctTransient : GRD_TransientPipeMaxMin.Tag = GridTagPipeMaxMinSummary
         If GRDLST_JunctionOutput.Count > 0 Then Exit Sub
         For JctType As Integer = 0 To mvarGridTagJctAll.GetUpperBound(0)
             If JctType > 0 Then mvarGridTagJctAll(JctType) = "Junction Output " & JctType

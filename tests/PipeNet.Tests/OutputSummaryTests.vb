@@ -873,12 +873,11 @@ Public Class OutputSummaryTests
         Assert.Equal(6, Rings)
     End Sub
 
-    ' A time simulation of the two-pressure model (J1 falling from 20 psia at 0 s to 16 psia at 1
-    ' s, steps of 0.5 s; J2 14.7 psia), its junction transient table sorted by P Stag. In (J2's
-    ' rows first), then that column changed to kPa: each row shows its own junction and time,
-    ' J2 14.7 x 6.894757 = 101.35 kPa, J1 20, 18 and 16 psia = 137.90, 124.11 and 110.32 kPa.
-    <Fact>
-    Public Sub JunctionTransientUnitChangeAfterASortKeepsEachRowsJunction()
+    ''' <summary>
+    ''' A time simulation of the two-pressure model (J1 falling from 20 psia at 0 s to 16 psia at 1
+    ''' s, steps of 0.5 s; J2 14.7 psia); returns the junction transient table, its page in front.
+    ''' </summary>
+    Private Shared Function RunTwoPressureTimeRun() As RENVEVIAGrid
         BuildTwoPressureModel(20, 68, 1000, 0.01)
         With JctObj(JctIndexFromTag(1)).JPresKnown
             .ClearAllTransientData(0)
@@ -890,8 +889,24 @@ Public Class OutputSummaryTests
         TransientTests.SetTimes(0.5, 1)
         FORMMDI.MNU_AnalysisRun()
         FORMMDI.SetActiveForm(FORMOutput)
-        Dim Grid As RENVEVIAGrid = FORMOutput.GRD_JunctionTransient
-        FORMOutput.TAB_JunctionOutput.SelectedTab = CType(Grid.Parent, C1.Win.C1Command.C1DockingTabPage)
+        FORMOutput.TAB_JunctionOutput.SelectedTab = CType(FORMOutput.GRD_JunctionTransient.Parent, C1.Win.C1Command.C1DockingTabPage)
+        Return FORMOutput.GRD_JunctionTransient
+    End Function
+
+    ''' <summary>Each row of Grid, by its label, shows in column Col J1 20, 18 and 16 psia and J2 14.7 psia x 6.894757 kPa.</summary>
+    Private Shared Sub AssertTwoPressureKPa(ByVal Grid As RENVEVIAGrid, ByVal Col As Integer)
+        Dim Shown = Enumerable.Range(1, Grid.Rows - 1).ToDictionary(Function(r) Grid.TextMatrix(r, 0), Function(r) CDbl(Grid.TextMatrix(r, Col)))
+        For Each Row As Object() In {New Object() {"2 (0 seconds)", 101.35}, New Object() {"2 (1 seconds)", 101.35}, New Object() {"1 (0 seconds)", 137.9}, New Object() {"1 (0.5 seconds)", 124.11}, New Object() {"1 (1 seconds)", 110.32}}
+            Assert.InRange(Shown(CStr(Row(0))), CDbl(Row(1)) - 0.06, CDbl(Row(1)) + 0.06)
+        Next
+    End Sub
+
+    ' The two-pressure model's time run, its junction transient table sorted by P Stag. In (J2's
+    ' rows first), then that column changed to kPa: each row shows its own junction and time,
+    ' J2 14.7 x 6.894757 = 101.35 kPa, J1 20, 18 and 16 psia = 137.90, 124.11 and 110.32 kPa.
+    <Fact>
+    Public Sub JunctionTransientUnitChangeAfterASortKeepsEachRowsJunction()
+        Dim Grid As RENVEVIAGrid = RunTwoPressureTimeRun()
         Dim Col As Integer = GraphOutputTests.ColumnOf(Grid, "P Stag. In")
         GraphOutputTests.ClickCell(Grid, 1, Col)
         FORMMenus.tb_Output_SortOutput.PerformClick()
@@ -903,10 +918,7 @@ Public Class OutputSummaryTests
         GraphOutputTests.ClickCell(Grid, 0, Col)
         GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Grid, {EventArgs.Empty})
         Assert.Empty(Dialogs.Messages)
-        Dim Shown = Enumerable.Range(1, Grid.Rows - 1).ToDictionary(Function(r) Grid.TextMatrix(r, 0), Function(r) CDbl(Grid.TextMatrix(r, Col)))
-        For Each Row As Object() In {New Object() {"2 (0 seconds)", 101.35}, New Object() {"2 (1 seconds)", 101.35}, New Object() {"1 (0 seconds)", 137.9}, New Object() {"1 (0.5 seconds)", 124.11}, New Object() {"1 (1 seconds)", 110.32}}
-            Assert.InRange(Shown(CStr(Row(0))), CDbl(Row(1)) - 0.06, CDbl(Row(1)) + 0.06)
-        Next
+        AssertTwoPressureKPa(Grid, Col)
     End Sub
 
     ''' <summary>Grid's page brought to the front and its column Col scrolled to, pressed in row Row with Button.</summary>
@@ -1011,6 +1023,25 @@ Public Class OutputSummaryTests
                 Assert.InRange(CDbl(Grid.TextMatrix(r, Col)), Hand - 0.06, Hand + 0.06)
             Next
         Next
+        Assert.Empty(Dialogs.Messages)
+    End Sub
+
+    ' The two-pressure model's time run: a right press on the junction transient table's P Static
+    ' In, Change Units..., kPa: that column shows each row's own pressure in kPa (J1 137.90,
+    ' 124.11 and 110.32 at 0, 0.5 and 1 s, J2 101.35), the pipe transient table's stays in psia.
+    <Fact>
+    Public Sub JunctionTransientRightPressChangeUnitsChangesItsOwnColumn()
+        Dim Grid As RENVEVIAGrid = RunTwoPressureTimeRun()
+        Dim Col As Integer = GraphOutputTests.ColumnOf(Grid, "P Static In")
+        Dialogs.Answer(Of UnitChangeForm)(Sub(f)
+                                              f.LST_Units.SelectedIndex = f.LST_Units.FindStringExact("kPa")
+                                              f.BTN_OK.PerformClick()
+                                          End Sub)
+        PressCell(Grid, 1, Col, MouseButtons.Right)
+        GetType(ToolStrip).GetMethod("OnItemClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(FORMOutput.mQuickGraphUnits, {New ToolStripItemClickedEventArgs(FORMOutput.mChangeUnits)})
+        Assert.EndsWith("(kPa)", Grid.TextMatrix(0, Col))
+        AssertTwoPressureKPa(Grid, Col)
+        Assert.EndsWith("(psia)", FORMOutput.GRD_TransientPipeOutput.TextMatrix(0, GraphOutputTests.ColumnOf(FORMOutput.GRD_TransientPipeOutput, "P Static In")))
         Assert.Empty(Dialogs.Messages)
     End Sub
 
