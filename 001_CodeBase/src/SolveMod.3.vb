@@ -206,10 +206,14 @@ Partial Module SolveMod
         End With
     End Sub
 
-    ''' <summary>Shows Grid alone on a page of Tab (named Name, titled Text), made the first time.</summary>
+    ''' <summary>
+    ''' Shows Grid alone on a page of Tab (named Name, titled Text), made the first time and tagged
+    ''' -1, as a page with no junction table of a type, which the unit change and the column drag
+    ''' skip (a junction type's page is tagged with its type after).
+    ''' </summary>
     Private Sub ShowOnOwnPage(ByVal Tab As C1.Win.C1Command.C1DockingTab, ByVal Grid As Control, ByVal Name As String, ByVal Text As String)
         Dim Page As C1.Win.C1Command.C1DockingTabPage = TryCast(Grid.Parent, C1.Win.C1Command.C1DockingTabPage)
-        If Page Is Nothing Then Page = New C1.Win.C1Command.C1DockingTabPage With {.Name = Name, .Text = Text}
+        If Page Is Nothing Then Page = New C1.Win.C1Command.C1DockingTabPage With {.Name = Name, .Text = Text, .Tag = "-1"}
         If Not Tab.TabPages.Contains(Page) Then Tab.TabPages.Add(Page)
         Grid.Parent = Page : Grid.Dock = DockStyle.Fill : Grid.Visible = True
     End Sub

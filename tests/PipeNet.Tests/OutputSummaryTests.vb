@@ -803,6 +803,19 @@ Public Class OutputSummaryTests
         Assert.Empty(Dialogs.Messages)
     End Sub
 
+    ''' <summary>
+    ''' Grid's column From dragged by its heading to column [To] as the grid does it: BeforeDragColumn
+    ''' raised to its handlers, if any (and not cancelled), the column moved, AfterDragColumn raised.
+    ''' </summary>
+    Private Shared Sub DragColumn(ByVal Grid As RENVEVIAGrid, ByVal From As Integer, ByVal [To] As Integer)
+        Dim Raise = Sub(Name As String, e As C1.Win.C1FlexGrid.DragRowColEventArgs) CType(GetType(C1.Win.C1FlexGrid.C1FlexGridBase).GetField(Name & "Event", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Grid), [Delegate])?.DynamicInvoke(Grid, e)
+        Dim Before As New C1.Win.C1FlexGrid.DragRowColEventArgs(0, From, [To])
+        Raise("BeforeDragColumn", Before)
+        Assert.False(Before.Cancel)
+        Grid.ColPosition(From) = [To]
+        Raise("AfterDragColumn", New C1.Win.C1FlexGrid.DragRowColEventArgs(0, From, [To]))
+    End Sub
+
     ' The insulated pipe's T Inlet Wall Outside dragged by its heading to column 2, before Name (the
     ' grid raising BeforeDragColumn, moving the column and raising AfterDragColumn), then changed
     ' to deg. C by a double-click on its heading there: the next run shows Results Diagram, T Inlet
@@ -810,13 +823,7 @@ Public Class OutputSummaryTests
     <Fact>
     Public Sub HeatTransferTableColumnDragMovesTheDraggedColumn()
         Dim Grid As RENVEVIAGrid = RunInsulatedPipe()
-        Dim From As Integer = GraphOutputTests.ColumnOf(Grid, "T Inlet Wall Outside")
-        Dim Raise = Sub(Name As String, e As C1.Win.C1FlexGrid.DragRowColEventArgs) CType(GetType(C1.Win.C1FlexGrid.C1FlexGridBase).GetField(Name & "Event", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Grid), [Delegate]).DynamicInvoke(Grid, e)
-        Dim Before As New C1.Win.C1FlexGrid.DragRowColEventArgs(0, From, 2)
-        Raise("BeforeDragColumn", Before)
-        Assert.False(Before.Cancel)
-        Grid.ColPosition(From) = 2
-        Raise("AfterDragColumn", New C1.Win.C1FlexGrid.DragRowColEventArgs(0, From, 2))
+        DragColumn(Grid, GraphOutputTests.ColumnOf(Grid, "T Inlet Wall Outside"), 2)
         ColumnToDegC(Grid, 2)
 
         FORMMDI.MNU_AnalysisRun()
@@ -1042,6 +1049,34 @@ Public Class OutputSummaryTests
         Assert.EndsWith("(kPa)", Grid.TextMatrix(0, Col))
         AssertTwoPressureKPa(Grid, Col)
         Assert.EndsWith("(psia)", FORMOutput.GRD_TransientPipeOutput.TextMatrix(0, GraphOutputTests.ColumnOf(FORMOutput.GRD_TransientPipeOutput, "P Static In")))
+        Assert.Empty(Dialogs.Messages)
+    End Sub
+
+    ' Air from 20 psia (J1, "D") through valves J2 ("B", Cv 25) and J3 ("A", Cv 5) to 14.7 psia
+    ' (J4, "C"), run. On the valves' page the Name column dragged past Mass Flow Rate, dP Stag.
+    ' Total and P Stag. In; then the All Junctions table sorted by Name: A, B, C, D (J3, J2, J4,
+    ' J1), and by P Stag. In: the pressure falls along the flow, J4, J3, J2, J1.
+    <Fact>
+    Public Sub SortAfterAColumnDragOnAJunctionTypePage()
+        BuildLine({JunctionTypeEnum.PRESSURE_KNOWN, JunctionTypeEnum.VALVE, JunctionTypeEnum.VALVE, JunctionTypeEnum.PRESSURE_KNOWN}, {500, 300, 300}, 0.05)
+        JctObj(JctIndexFromTag(1)).JPresKnown.Pressure = 20 : JctObj(JctIndexFromTag(4)).JPresKnown.Pressure = 14.7
+        JctObj(JctIndexFromTag(2)).JValve.LossType = 0 : JctObj(JctIndexFromTag(2)).JValve.LossValueUser = 25
+        JctObj(JctIndexFromTag(3)).JValve.LossType = 0 : JctObj(JctIndexFromTag(3)).JValve.LossValueUser = 5
+        For Each Named As String() In {New String() {"1", "D"}, New String() {"2", "B"}, New String() {"3", "A"}, New String() {"4", "C"}}
+            JctObj(JctIndexFromTag(CInt(Named(0)))).Name = Named(1)
+        Next
+        ModelDefined()
+        FORMMDI.MNU_AnalysisRun()
+        FORMMDI.SetActiveForm(FORMOutput)
+        Dim Valves As RENVEVIAGrid = FORMOutput.GRDLST_JunctionOutput(JunctionTypeEnum.VALVE)
+        PressCell(Valves, 1, 1)
+        DragColumn(Valves, GraphOutputTests.ColumnOf(Valves, "Name"), GraphOutputTests.ColumnOf(Valves, "P Stag. In"))
+        Dim Grid As RENVEVIAGrid = FORMOutput.GRDLST_JunctionOutput(0)
+        For Each Sorted As Object() In {New Object() {"Name", "3 2 4 1"}, New Object() {"P Stag. In", "4 3 2 1"}}
+            PressCell(Grid, 1, GraphOutputTests.ColumnOf(Grid, CStr(Sorted(0))))
+            FORMMenus.tb_Output_SortOutput.PerformClick()
+            Assert.Equal(CStr(Sorted(1)), String.Join(" ", Enumerable.Range(1, Grid.Rows - 1).Select(Function(r) Grid.TextMatrix(r, 0))))
+        Next
         Assert.Empty(Dialogs.Messages)
     End Sub
 
