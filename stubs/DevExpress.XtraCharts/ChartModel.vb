@@ -795,7 +795,7 @@ Namespace DevExpress.XtraCharts
             Dim x = Chart.ValueToPixel(axisX, argument, PlotRect)
             Dim y = Chart.ValueToPixel(axisY, value, PlotRect)
             cc.Point = New Point(CInt(Math.Round(x)), CInt(Math.Round(y)))
-            cc.Visibility = If(PlotRect.Contains(cc.Point), DefaultBoolean.True, DefaultBoolean.False)
+            cc.Visibility = If(New Rectangle(PlotRect.Location, PlotRect.Size + New Size(1, 1)).Contains(cc.Point), DefaultBoolean.True, DefaultBoolean.False)
             Return cc
         End Function
 
