@@ -140,9 +140,10 @@ Partial Friend Class GraphForm
                             End If
 
 
+                            ' A point on a secondary Y axis takes that axis' title and units.
                             Dim text = FormatAnnotText( _
                                 GraphAxisX.Title.Text.Trim, _
-                                GraphAxisY.Title.Text.Trim, _
+                                If(CObj(GRA_Data.Series(r.point.Series).View).AxisY, GraphAxisY).Title.Text.Trim, _
                                 "", _
                                 "", _
                                 Commonnumbers.FormattedNumber(sp.NumericalArgument, low, high, OutputData.Digits), _

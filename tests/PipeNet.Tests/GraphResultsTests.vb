@@ -477,4 +477,30 @@ Public Class GraphResultsTests
         Assert.Equal("Pressure Static|Flow Length (feet)     : 500.00|Pressure Static (psia) : 14.75", Replace(Replace(Tip, ChrW(160), " "), vbCrLf, "|"))
     End Sub
 
+    ' The profile of pipes 2 and 3 with Temperature Stagnation picked for its secondary Y row
+    ' (Add, Insert Secondary Y): adiabatic pipes keep the 68 deg. F of the supplies, so with Tools
+    ' > Hot Spot on Graph checked the pointer on the secondary line's point at J3 (500 ft, on the
+    ' plot's bottom edge) shows 68.00 under that axis' title and units, not Pressure Static (psia).
+    <Fact>
+    Public Sub HotSpotOfASecondaryAxisPointShowsItsOwnParameter()
+        RunBranchPath()
+        ProfileOf(1, 2)
+        With FORMGraphData.tvw_ProfileParameters
+            .tvw_Params.FocusedNode = .tvw_Params.Nodes(0)
+            .mAddInsertSecondaryY.PerformClick()
+            GetType(DevExpress.XtraTreeList.TreeList).GetMethod("ShowEditorAt", Hidden).Invoke(.tvw_Params, {.tvw_Params.FocusedNode, .clParameter})
+            Dim Editor As ComboBox = CType(.tvw_Params.ActiveEditor, ComboBox)
+            Editor.SelectedIndex = Editor.Items.Cast(Of Object).ToList().FindIndex(Function(i) Editor.GetItemText(i) = "Temperature Stagnation")
+            .tvw_Params.CloseEditor()
+        End With
+        FORMGraphData.btn_Apply.PerformClick()
+        FORMMenus.tb_GR_HotSpot.PerformClick()
+        Dim Chart As DevExpress.XtraCharts.ChartControl = FORMGraph.GRA_Data
+        Chart.Refresh()
+        Dim J3 As Drawing.Point = CType(Chart.Diagram, DevExpress.XtraCharts.XYDiagram2D).DiagramToPoint(500, 68.0, FORMGraph.GraphAxisX, FORMGraph.GraphAxisY2).Point
+        GetType(Control).GetMethod("OnMouseMove", Hidden).Invoke(Chart, {New MouseEventArgs(MouseButtons.None, 0, J3.X, J3.Y, 0)})
+        Dim Tip As String = CStr(GetType(C1.Win.C1SuperTooltip.C1SuperTooltip).GetField("_shownText", Hidden).GetValue(FORMGraph.tt_graph))
+        Assert.Equal("Temperature Stagnation|Flow Length (feet)              : 500.00|Temperature Stagnation (deg. F) : 68.00", Replace(Replace(Tip, ChrW(160), " "), vbCrLf, "|"))
+    End Sub
+
 End Class
