@@ -77,6 +77,7 @@ Partial Friend Class OutputForm
         Dim SortDataString() As String
         Dim SortTagData() As Integer
         Dim TextOnly As Boolean
+        Dim TimeWithUnits As Boolean
         Dim NumRows As Integer
         Dim WorkingFormDialog As CancelForm
 
@@ -153,16 +154,20 @@ Partial Friend Class OutputForm
                 End If
                 If (COMPDATA.SlurryTransOutputParams(COMPDATA.OutputData.DisplayOrderSlurryTrans(SortCol).ParamID).TextOnlyOutput) = True Then TextOnly = True
             Case GridTagPipeMaxMinSummary
+                ' Each number parameter of the transient list (the table has no columns for the
+                ' text ones) takes six adjacent columns: its Max, the Max's Time and Station, then
+                ' the same for its Min. Ceiling(SortCol / 6) counts the number parameters, columns
+                ' 1 to 6 the first, 7 to 12 the second.
+                PipeTransientIND = Enumerable.Range(1, Math.Min(COMPDATA.OutputData.NumPipeTransParamsUsed, COMPDATA.OutputData.DisplayOrderPipeTrans.GetUpperBound(0))).Where(Function(c) Not COMPDATA.PipeTransOutputParams(COMPDATA.OutputData.DisplayOrderPipeTrans(c).ParamID).TextOnlyOutput).ElementAt(CInt(Math.Ceiling(SortCol / 6)) - 1)
                 If (GridData.Rows > 100) Then
-                    ' Each transient parameter takes six adjacent columns in this table.
-                    ' Ceiling(SortCol / 6) maps columns 1 to 6 to parameter 1, and column 7 to
-                    ' parameter 2.
-                    WorkingFormDialog.LBL_Info.Text = "Sorting Pipe Transient Max/Min Table by " & COMPDATA.PipeTransOutputParams(COMPDATA.OutputData.DisplayOrderPipeTrans(CInt(Math.Ceiling(SortCol / 6))).ParamID).HeaderNoUnits
+                    WorkingFormDialog.LBL_Info.Text = "Sorting Pipe Transient Max/Min Table by " & COMPDATA.PipeTransOutputParams(COMPDATA.OutputData.DisplayOrderPipeTrans(PipeTransientIND).ParamID).HeaderNoUnits
                     WorkingFormDialog.Show()
                     WorkingFormDialog.Refresh()
                 End If
-                PipeTransientIND = CInt(Math.Ceiling(SortCol / 6))
-                If (COMPDATA.PipeTransOutputParams(COMPDATA.OutputData.DisplayOrderPipeTrans(PipeTransientIND).ParamID).TextOnlyOutput) = True Then TextOnly = True
+                ' The Station is text, and so is the Time in the clock formats (every time with
+                ' the same fields); the Time in the others ("0.5 seconds") sorts by its number.
+                If (SortCol - 1) Mod 3 = 2 Or ((SortCol - 1) Mod 3 = 1 And COMPDATA.OutputData.TimeFormatIndex > 0) Then TextOnly = True
+                TimeWithUnits = ((SortCol - 1) Mod 3 = 1)
             Case GridTagPipeOptimization
                 If (GridData.Rows > 100) Then
                     WorkingFormDialog.LBL_Info.Text = "Sorting Pipe Optimization Table by " & COMPDATA.PipeOptOutputParams(COMPDATA.OutputData.DisplayOrderPipeOpt(SortCol).ParamID).HeaderNoUnits
@@ -278,7 +283,7 @@ Partial Friend Class OutputForm
             If TextOnly = True Then
                 SortStringData(x) = GridData.Text.Trim
             Else
-                SortFloatData(x) = CommonNumbers.CSingle(GridData.Text, False, False)
+                SortFloatData(x) = CommonNumbers.CSingle(If(TimeWithUnits, GridData.Text.Trim.Split(" "c)(0), GridData.Text), False, False)
                 If Absolute = -1 Then
                     SortFloatData(x) = Math.Abs(SortFloatData(x))
                 End If

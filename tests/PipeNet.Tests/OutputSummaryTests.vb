@@ -991,13 +991,12 @@ Public Class OutputSummaryTests
         Assert.Empty(Dialogs.Messages)
     End Sub
 
-    ' A time simulation of J1 falling from 20 psia at 0 s to 16 psia at 1 s (steps of 0.5 s) through
-    ' valves J2 (Cv 25) and J3 (Cv 5) to 14.7 psia (J4), pipes of 500, 300 and 300 ft of 0.05 ft.
-    ' The pipe transient table, the valve summary and the valve transient summary, each sorted by P
-    ' Static In, then that column changed to kPa: each row (its object and time) shows its own value
-    ' before the change x 6.894757.
-    <Fact>
-    Public Sub UnitChangeAfterASortKeepsEachRowsObjectInThePipeTransientTableAndTheSummaries()
+    ''' <summary>
+    ''' A time simulation of J1 falling from 20 psia at 0 s to 16 psia at 1 s (steps of 0.5 s) through
+    ''' valves J2 (Cv 25) and J3 (Cv 5) to 14.7 psia (J4), pipes of 500, 300 and 300 ft of 0.05 ft,
+    ''' run, the Output window active.
+    ''' </summary>
+    Private Shared Sub RunValveLineTimeRun()
         BuildLine({JunctionTypeEnum.PRESSURE_KNOWN, JunctionTypeEnum.VALVE, JunctionTypeEnum.VALVE, JunctionTypeEnum.PRESSURE_KNOWN}, {500, 300, 300}, 0.05)
         JctObj(JctIndexFromTag(4)).JPresKnown.Pressure = 14.7
         JctObj(JctIndexFromTag(2)).JValve.LossType = 0 : JctObj(JctIndexFromTag(2)).JValve.LossValueUser = 25
@@ -1013,6 +1012,14 @@ Public Class OutputSummaryTests
         TransientTests.SetTimes(0.5, 1)
         FORMMDI.MNU_AnalysisRun()
         FORMMDI.SetActiveForm(FORMOutput)
+    End Sub
+
+    ' The valve line's time run: the pipe transient table, the valve summary and the valve
+    ' transient summary, each sorted by P Static In, then that column changed to kPa: each row (its
+    ' object and time) shows its own value before the change x 6.894757.
+    <Fact>
+    Public Sub UnitChangeAfterASortKeepsEachRowsObjectInThePipeTransientTableAndTheSummaries()
+        RunValveLineTimeRun()
         For Each Grid As RENVEVIAGrid In {FORMOutput.GRD_TransientPipeOutput, FORMOutput.GRDLST_Summary(OutputForm.summarygridEnum.summarygridValve), FORMOutput.GRDLST_Summary(OutputForm.summarygridEnum.summarygridValveTrans)}
             Dim Col As Integer = GraphOutputTests.ColumnOf(Grid, "P Static In")
             PressCell(Grid, 1, Col)
@@ -1049,6 +1056,25 @@ Public Class OutputSummaryTests
         Assert.EndsWith("(kPa)", Grid.TextMatrix(0, Col))
         AssertTwoPressureKPa(Grid, Col)
         Assert.EndsWith("(psia)", FORMOutput.GRD_TransientPipeOutput.TextMatrix(0, GraphOutputTests.ColumnOf(FORMOutput.GRD_TransientPipeOutput, "P Static In")))
+        Assert.Empty(Dialogs.Messages)
+    End Sub
+
+    ' The valve line's time run: the Max/Min table sorted by the Time of Min P Static Out, then
+    ' again: pipe 3 first, then last, the times in order (0, 1, 1 s, then 1, 1, 0 s). Pipe 3's outlet
+    ' at J4's fixed 14.7 psia is lowest in static pressure at 0 s, when its flow (dynamic pressure)
+    ' is highest; pipes 1 and 2 at 1 s, when J1 has fallen to 16 psia.
+    <Fact>
+    Public Sub MaxMinTableSortsByATimeColumn()
+        RunValveLineTimeRun()
+        Dim Grid As RENVEVIAGrid = FORMOutput.GRD_TransientPipeMaxMin
+        Dim Col As Integer = GraphOutputTests.ColumnOf(Grid, "Min P Static Out") + 1
+        For Each Descending As Boolean In {False, True}
+            PressCell(Grid, 1, Col)
+            FORMMenus.tb_Output_SortOutput.PerformClick()
+            Dim Times = Enumerable.Range(1, Grid.Rows - 1).Select(Function(r) CDbl(Grid.TextMatrix(r, Col).Replace(" seconds", ""))).ToList()
+            Assert.Equal(If(Descending, {1.0, 1.0, 0.0}, {0.0, 1.0, 1.0}), Times)
+            Assert.Equal("3", Grid.TextMatrix(If(Descending, 3, 1), 0))
+        Next
         Assert.Empty(Dialogs.Messages)
     End Sub
 
