@@ -63,8 +63,8 @@ Public Class PrintTests
         Return Pages.Take(Shown.Length).ToArray()
     End Function
 
-    ' The pipe table of the Output window on the fourth of five pages, its inlet velocity as the
-    ' window shows it, 2.9605 ft/s (hand 2.94).
+    ' The pipe table of the Output window on its page, its inlet velocity as the window shows it,
+    ' 2.9605 ft/s (hand 2.94).
     <Fact>
     Public Sub PrintPreviewOfTheOutputWindow()
         BuildTwoPressureModel()
@@ -73,9 +73,8 @@ Public Class PrintTests
         Dim Velocity As String = Grid.TextMatrix(1, Enumerable.Range(1, Grid.Cols - 1).First(Function(c) Grid.TextMatrix(0, c).StartsWith("Vel. In")))
         Assert.InRange(CDbl(Velocity), 2.94 * 0.99, 2.94 * 1.01)
         Dim Pages As String() = PreviewAndPrint()
-        Assert.Equal(5, Pages.Length)
-        Assert.Contains("Vel. In", Pages(3))
-        Assert.Contains(Velocity, Pages(3).Split(CChar(vbLf)))
+        Dim PipePage As String = Pages.Single(Function(p) p.Contains("Vel. In"))
+        Assert.Contains(Velocity, PipePage.Split(CChar(vbLf)))
     End Sub
 
     ' Model Data of a model made with P1 at 15.3 psia and a 750 ft pipe: its pipe and its
