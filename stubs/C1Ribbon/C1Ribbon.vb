@@ -326,7 +326,8 @@ Namespace C1.Win.C1Ribbon
             _host = New ToolStripControlHost(_bar)
             ' Mono's finalizer would dispose the track bar on its own thread: only Dispose does.
             GC.SuppressFinalize(_host)
-            AddHandler _bar.ValueChanged, Sub(s, e) RaiseEvent ValueChanged(Me, e)
+            ' A value set while its status bar initialises (the designer's) raises no ValueChanged.
+            AddHandler _bar.ValueChanged, Sub(s, e) If Not (TypeOf _host.Owner Is C1StatusBar AndAlso CType(_host.Owner, C1StatusBar).Initializing) Then RaiseEvent ValueChanged(Me, e)
             AddHandler _bar.Scroll, Sub(s, e) RaiseEvent Scroll(Me, e)
             AddHandler _bar.MouseUp, Sub(s, e) RaiseEvent MouseUp(Me, e)
             Wire()
@@ -417,6 +418,7 @@ Namespace C1.Win.C1Ribbon
         Private ReadOnly _right As New RibbonItemCollection
         Private ReadOnly _spring As New ToolStripStatusLabel With {.Spring = True}
         Public Property VisualStyle As VisualStyle
+        Friend Initializing As Boolean
 
         Public Sub New()
             AddHandler _left.Changed, Sub(s, e) Rebuild()
@@ -458,9 +460,11 @@ Namespace C1.Win.C1Ribbon
         End Sub
 
         Public Sub BeginInit() Implements ISupportInitialize.BeginInit
+            Initializing = True
         End Sub
 
         Public Sub EndInit() Implements ISupportInitialize.EndInit
+            Initializing = False
         End Sub
     End Class
 
