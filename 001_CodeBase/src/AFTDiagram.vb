@@ -430,25 +430,15 @@ Friend Class AFTDiagram
         ResetPrintCounters()
     End Sub
 
-    ' The part of the margin area left for the content once the title box is taken off.
-    Private Function ContentArea(ByVal Margins As Rectangle) As Rectangle
-        Dim cfg As RENVEVIAPageConfig = RENVEVIAPageConfiguration
-        Select Case cfg.BoxPosition
-            Case PrinterForm.BoxPositionEnum.Top
-                Return New Rectangle(Margins.Left, Margins.Top + cfg.BoxHeight, Margins.Width, Math.Max(1, Margins.Height - cfg.BoxHeight))
-            Case PrinterForm.BoxPositionEnum.Bottom
-                Return New Rectangle(Margins.Left, Margins.Top, Margins.Width, Math.Max(1, Margins.Height - cfg.BoxHeight))
-        End Select
-        Return Margins
-    End Function
-
     Protected Overrides Sub PrintPage(sender As Object, e As Printing.PrintPageEventArgs)
         If RENVEVIACancelPrint Then
             e.Cancel = True
             e.HasMorePages = False
             Exit Sub
         End If
-        Dim Area As Rectangle = ContentArea(e.MarginBounds)
+        ' The title box sits in the top or bottom margin (the page configurations widen that
+        ' margin by the box's height): the content has the whole margin area.
+        Dim Area As Rectangle = e.MarginBounds
         Dim Page As New Printing.PrintPageEventArgs(e.Graphics, Area, e.PageBounds, e.PageSettings)
         Dim Column As Integer = 1
         Dim Row As Integer = 1

@@ -414,7 +414,8 @@ Module PrinterMod
                     ' Only this leading blank line is tagged newPage = True. A section break
                     ' therefore comes before the heading, never between the heading and its body.
                     AddText(" ", fnt, pd, pi, True)
-                    AddText(pi.Text, New Font(fnt, FontStyle.Underline), pd, pi, False)
+                    ' A tab's && shows as &.
+                    AddText(pi.Text.Replace("&&", "&"), New Font(fnt, FontStyle.Underline), pd, pi, False)
                     AddText(" ", fnt, pd, pi, False)
                     ' Only the first control on the tab page is printed. List boxes are printed
                     ' line by line, grids are added as the grid object itself, and any other

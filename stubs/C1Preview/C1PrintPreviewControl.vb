@@ -82,8 +82,9 @@ Namespace C1.Win.C1Preview
             Return True
         End Function
 
-        ' Mono's preview draws each page on a sheet of the paper's upright size: while it draws, a
-        ' landscape page is handed over as upright paper of the turned size, with its margins kept.
+        ' Mono's preview draws each page on a sheet of the paper's upright size, and its printer lays
+        ' a landscape page's margins out turned: while either draws, a landscape page is handed over
+        ' as upright paper of the turned size, with its margins kept.
         Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
             If Document IsNot Nothing Then AddHandler Document.QueryPageSettings, AddressOf TurnLandscape
             Try
@@ -93,7 +94,7 @@ Namespace C1.Win.C1Preview
             End Try
         End Sub
 
-        Private Sub TurnLandscape(ByVal sender As Object, ByVal e As QueryPageSettingsEventArgs)
+        Friend Sub TurnLandscape(ByVal sender As Object, ByVal e As QueryPageSettingsEventArgs)
             If Not e.PageSettings.Landscape Then Return
             Dim Paper As PaperSize = e.PageSettings.PaperSize
             e.PageSettings.Landscape = False
@@ -309,7 +310,9 @@ Namespace C1.Win.C1Preview
                                        If dlg.ShowDialog(FindForm()) = DialogResult.OK Then
                                            ' Mono's preview leaves its own controller on the document.
                                            doc.PrintController = New PrinterController
+                                           AddHandler doc.QueryPageSettings, AddressOf _pane.TurnLandscape
                                            doc.Print()
+                                           RemoveHandler doc.QueryPageSettings, AddressOf _pane.TurnLandscape
                                        End If
                                    End Using
                                End Sub)

@@ -78,7 +78,7 @@ Public Class PrintTests
     End Sub
 
     ' Model Data of a model made with P1 at 15.3 psia and a 750 ft pipe: its pipe and its
-    ' assigned pressures in the pages.
+    ' assigned pressures in the pages, and the fittings page's heading as its tab shows it.
     <Fact>
     Public Sub PrintPreviewOfModelData()
         BuildTwoPressureModel(P1:=15.3, LengthFt:=750)
@@ -90,6 +90,7 @@ Public Class PrintTests
         Assert.Contains("750", Lines)
         Assert.Contains("15.3", Lines)
         Assert.Contains("14.7", Lines)
+        Assert.Contains("Pipe Fittings & Losses", Lines)
     End Sub
 
     ' The Visual Report with the pipes' mass flow at 4 digits: P1's caption on the page, 4.400E-04
