@@ -33,6 +33,7 @@ Friend Class PrintPreviewForm
 
         Me.PrintDocument = PrintDocument
         PVW_PrintPreview.Document = CType(Me.PrintDocument, Printing.PrintDocument)
+        AddHandler PVW_PrintPreview.Document.QueryPageSettings, AddressOf TurnLandscape
         PVW_PrintPreview.StartPage = 0
         TXT_Page.Text = "1"
         BTN_PrevPage.Left += 5
@@ -227,6 +228,18 @@ Friend Class PrintPreviewForm
     End Sub
 
 #End Region
+
+    ''' <summary>
+    ''' Mono's preview draws each page on a sheet of the paper's upright size, and its printer lays a
+    ''' landscape page's margins out turned: a landscape page is handed over as upright paper of the
+    ''' turned size, with its margins kept.
+    ''' </summary>
+    Private Sub TurnLandscape(ByVal sender As Object, ByVal e As Printing.QueryPageSettingsEventArgs)
+        If Not e.PageSettings.Landscape Then Return
+        Dim Paper As Printing.PaperSize = e.PageSettings.PaperSize
+        e.PageSettings.Landscape = False
+        e.PageSettings.PaperSize = New Printing.PaperSize(Paper.PaperName, Paper.Height, Paper.Width)
+    End Sub
 
     ''' <summary>
     ''' Prints the pages on the printer. Mono's printer graphics set text in points whatever the page

@@ -382,7 +382,7 @@ Public Class JobTests
                                                frm.BTN_OK.PerformClick()
                                            End Sub)
         Dialogs.Answer(Of PrintPreviewForm)(Sub(frm)
-                                                Shown = PreviewPages(frm.PVW_PrintPreview)
+                                                Shown = PreviewPages(frm.PVW_PrintPreview).Length
                                                 Dialogs.AnswerPrint()
                                                 frm.BTN_Print.PerformClick()
                                                 ' Closed as by its button, which is off while the preview is drawn.
@@ -483,7 +483,7 @@ Public Class JobTests
     <Fact>
     Public Sub GraphOfARangeCustomisedSavedCopiedAndPrinted()
         Dim PngFile As String = TempFile("graph.png")
-        Dim Points As Integer, Title As String = "", Pages As Integer, Copied As Boolean
+        Dim Points As Integer, Title As String = "", Pages As Drawing.Printing.PreviewPageInfo() = Nothing, Copied As Boolean
         PickFluid("water")
         Assert.True(Calculate(inputmodeEnum.inputmode2ndRange, propertyEnum.propertySaturatedLiquid, Nothing, {},
                               propertyEnum.propertyTemperature, "deg. C", {"100", "150", "25"}))
@@ -515,7 +515,8 @@ Public Class JobTests
         Assert.Equal("Boiling water", Title)
         Assert.Equal({&H89, &H50, &H4E, &H47}, IO.File.ReadAllBytes(PngFile).Take(4).Select(Function(b) CInt(b)))
         Assert.True(Copied)
-        Assert.Equal(1, Pages)
+        ' One landscape page, drawn whole on the stand-in printer's A4 sheet turned (11.69 x 8.27 in).
+        Assert.Equal(New Drawing.Size(1169, 827), Pages.Single().Image.Size)
     End Sub
 
     <Fact>

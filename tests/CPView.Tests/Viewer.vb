@@ -134,9 +134,9 @@ Friend Module Viewer
     Private ReadOnly PdfFolder As String = IO.Directory.CreateDirectory(IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), "PDF")).FullName
 
     ''' <summary>The pages the preview control draws, which Mono keeps once it has painted them.</summary>
-    Friend Function PreviewPages(ByVal Preview As PrintPreviewControl) As Integer
+    Friend Function PreviewPages(ByVal Preview As PrintPreviewControl) As Drawing.Printing.PreviewPageInfo()
         Preview.Refresh()
-        Return CType(GetType(PrintPreviewControl).GetField("page_infos", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Preview), Array).Length
+        Return CType(GetType(PrintPreviewControl).GetField("page_infos", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Preview), Drawing.Printing.PreviewPageInfo())
     End Function
 
     Friend Function PrintedFiles() As String()
