@@ -446,7 +446,8 @@ Namespace Northwoods.Go
         End Function
 
         Private Function MakeFormat() As StringFormat
-            Dim sf As New StringFormat()
+            ' Text fitted on the screen may come out wider on a scaled page (the print preview): unclipped.
+            Dim sf As New StringFormat(StringFormatFlags.NoClip)
             Select Case mAlignment
                 Case TopRight, MiddleRight, BottomRight : sf.Alignment = StringAlignment.Far
                 Case MiddleTop, MiddleBottom, Middle : sf.Alignment = StringAlignment.Center
