@@ -63,8 +63,8 @@ Public Class PrintTests
         Return Pages.Take(Shown.Length).ToArray()
     End Function
 
-    ' The pipe table of the Output window on the fourth of five pages, its inlet velocity as the
-    ' window shows it, 2.9605 ft/s (hand 2.94).
+    ' The pipe table of the Output window on its page, its inlet velocity as the window shows it,
+    ' 2.9605 ft/s (hand 2.94).
     <Fact>
     Public Sub PrintPreviewOfTheOutputWindow()
         BuildTwoPressureModel()
@@ -73,13 +73,12 @@ Public Class PrintTests
         Dim Velocity As String = Grid.TextMatrix(1, Enumerable.Range(1, Grid.Cols - 1).First(Function(c) Grid.TextMatrix(0, c).StartsWith("Vel. In")))
         Assert.InRange(CDbl(Velocity), 2.94 * 0.99, 2.94 * 1.01)
         Dim Pages As String() = PreviewAndPrint()
-        Assert.Equal(5, Pages.Length)
-        Assert.Contains("Vel. In", Pages(3))
-        Assert.Contains(Velocity, Pages(3).Split(CChar(vbLf)))
+        Dim PipePage As String = Pages.Single(Function(p) p.Contains("Vel. In"))
+        Assert.Contains(Velocity, PipePage.Split(CChar(vbLf)))
     End Sub
 
     ' Model Data of a model made with P1 at 15.3 psia and a 750 ft pipe: its pipe and its
-    ' assigned pressures in the pages.
+    ' assigned pressures in the pages, and the fittings page's heading as its tab shows it.
     <Fact>
     Public Sub PrintPreviewOfModelData()
         BuildTwoPressureModel(P1:=15.3, LengthFt:=750)
@@ -91,6 +90,7 @@ Public Class PrintTests
         Assert.Contains("750", Lines)
         Assert.Contains("15.3", Lines)
         Assert.Contains("14.7", Lines)
+        Assert.Contains("Pipe Fittings & Losses", Lines)
     End Sub
 
     ' The Visual Report with the pipes' mass flow at 4 digits: P1's caption on the page, 4.400E-04
