@@ -43,7 +43,11 @@ Partial Friend Class OrificeForm
                     Load_Area_Units(CMB_UserBaseAreaUnits)
                     
                     'Enhancement 5494
-                    If Len(TXT_FlowArea.Text) > 0 Then
+                    If Len(TXT_FlowArea.Text) > 0 And OPT_FlowAreaType_Diameter.Checked Then
+                        ' A flow diameter is copied as its area, pi D^2 / 4, in square feet.
+                        TXT_UserBaseArea.Text = ToSTR(CSng((Convert_To_Feet(CMB_FlowAreaUnits.Text) * CSingle(TXT_FlowArea.Text, False, False)) ^ 2 * 3.1415927# / 4))
+                        Change_ComboBox_ListIndex(CMB_UserBaseAreaUnits, "feet2", False, False, False)
+                    ElseIf Len(TXT_FlowArea.Text) > 0 Then
                         'Value defined in flow area box, assign it to base area
                         'and select same units in base area tab.
                         TXT_UserBaseArea.Text = TXT_FlowArea.Text

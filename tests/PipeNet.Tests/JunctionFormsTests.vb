@@ -517,4 +517,35 @@ Public Class JunctionFormsTests
         Assert.Equal(29.3075, CDbl(K), 2)
     End Sub
 
+    ' A sharp orifice of 1 in diameter between pipes of 2 in ID (area ratio 0.25), its flow area
+    ' given as a diameter, with the base area type set to the user area: the user area takes the
+    ' orifice's area, pi/4 (1/12 ft)^2 = 0.005454154 ft2, and K on it is by hand
+    ' ((1 - 0.25) + 0.707 (1 - 0.25)^0.375)^2 / 0.25^2 x 0.25^2 = 1.91739, as for the flow area
+    ' given as 0.785398 in2 (the diameter number was copied as 1 ft2: K 64454.9).
+    <Fact>
+    Public Sub OrificeFlowDiameterCopiedToTheUserAreaAsItsArea()
+        BuildTwoPressureModel()
+        Dim J As Integer = AddJunctionBetween(JunctionTypeEnum.ORIFICE)
+        For Each Tag As Integer In {2, 3}
+            PipeObj(PipeIndexFromTag(Tag)).IDUnits = "inches"
+            PipeObj(PipeIndexFromTag(Tag)).ID = 2
+        Next
+        Dim K As String = Nothing
+        Dialogs.Answer(Of OrificeForm)(Sub(f)
+                                           f.OPT_OrificeType_Sharp.Checked = True
+                                           f.OPT_Loss_KConstant.Checked = True
+                                           f.OPT_FlowAreaType_Diameter.Checked = True
+                                           Change_ComboBox_ListIndex(f.CMB_FlowAreaUnits, "inches", False, False, False)
+                                           f.TXT_FlowArea.Text = "1"
+                                           GetType(Control).GetMethod("OnLeave", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.TXT_FlowArea, {EventArgs.Empty})
+                                           f.CMB_BaseAreaType.SelectedIndex = f.CMB_BaseAreaType.FindStringExact("User Specified Area")
+                                           K = f.TXT_Loss.Text
+                                           f.BTN_OK.PerformClick()
+                                       End Sub)
+        OpenJunctionWindow(J)
+        Assert.Empty(Dialogs.Messages)
+        Assert.Equal(1.91739, CDbl(K), 4)
+        Assert.Equal(0.005454154, JctObj(J).JOrifice.BaseAreaValue * Convert_To_Feet_Squared(JctObj(J).JOrifice.BaseAreaUnits), 8)
+    End Sub
+
 End Class
