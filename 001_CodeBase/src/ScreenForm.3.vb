@@ -40,6 +40,7 @@ Partial Friend Class ScreenForm
                         Call EnableTextBox(TXT_UserBaseArea, False, True, False)
                         CMB_UserBaseAreaUnits.BindEnd()
                         JUNCTION.SetBaseAreaOnSpecWindow(Me)
+                        UpdateLossValue()
                         ToggleHighlightTwice()
                         Exit Sub
 
@@ -53,7 +54,7 @@ Partial Friend Class ScreenForm
                         If Len(TXT_FlowArea.Text) > 0 Then
                             TXT_UserBaseArea.Text = TXT_FlowArea.Text
 
-                            CMB_BaseAreaType.SelectedIndex = CMB_FlowAreaUnits.SelectedIndex
+                            CMB_UserBaseAreaUnits.SelectedIndex = CMB_FlowAreaUnits.SelectedIndex
                         End If
 
                         If TXT_UserBaseArea.Enabled = True And TXT_UserBaseArea.Visible = True Then
@@ -78,6 +79,7 @@ Partial Friend Class ScreenForm
         ' Shared tail for types 2 and 3, unlisted types and an empty selection.
         CMB_UserBaseAreaUnits.BindEnd()
         JUNCTION.SetBaseAreaOnSpecWindow(Me)
+        UpdateLossValue()
         ToggleHighlightTwice()
 
     End Sub

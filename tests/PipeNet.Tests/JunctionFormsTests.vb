@@ -548,4 +548,37 @@ Public Class JunctionFormsTests
         Assert.Equal(0.005454154, JctObj(J).JOrifice.BaseAreaValue * Convert_To_Feet_Squared(JctObj(J).JOrifice.BaseAreaUnits), 8)
     End Sub
 
+    ' A sharp-edged perforated plate screen of 0.785398 in2 between pipes of 2 in ID (area ratio
+    ' 0.25): the base area type set to the user area keeps that choice, takes the screen's area in
+    ' in2 and shows K on it, by hand ((1 - 0.25) + 0.707 (1 - 0.25)^0.375)^2 / 0.25^2 x 0.25^2 =
+    ' 1.91739 (the choice jumped to Downstream Pipe Area, the list index of in2, and K stayed
+    ' 30.6782 on the pipe area).
+    <Fact>
+    Public Sub ScreenFlowAreaCopiedToTheUserArea()
+        BuildTwoPressureModel()
+        Dim J As Integer = AddJunctionBetween(JunctionTypeEnum.SCREEN_LOSS)
+        For Each Tag As Integer In {2, 3}
+            PipeObj(PipeIndexFromTag(Tag)).IDUnits = "inches"
+            PipeObj(PipeIndexFromTag(Tag)).ID = 2
+        Next
+        Dim K As String = Nothing
+        Dialogs.Answer(Of ScreenForm)(Sub(f)
+                                          f.OPT_ScreenType_Standard.Checked = True
+                                          f.OPT_Loss_KConstant.Checked = True
+                                          Change_ComboBox_ListIndex(f.CMB_FlowAreaUnits, "inches2", False, False, False)
+                                          f.TXT_FlowArea.Text = "0.785398"
+                                          GetType(Control).GetMethod("OnLeave", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.TXT_FlowArea, {EventArgs.Empty})
+                                          f.CMB_BaseAreaType.SelectedIndex = f.CMB_BaseAreaType.FindStringExact("User Specified Area")
+                                          K = f.TXT_Loss.Text
+                                          f.BTN_OK.PerformClick()
+                                      End Sub)
+        OpenJunctionWindow(J)
+        Assert.Empty(Dialogs.Messages)
+        Assert.Equal(1.91739, CDbl(K), 4)
+        With JctObj(J).JScreen
+            Assert.Equal(CInt(BaseAreaTypeEnum.baseareaUserArea), .BaseAreaType)
+            Assert.Equal("0.785398 inches2", ToSTR(.BaseAreaValue) & " " & .BaseAreaUnits)
+        End With
+    End Sub
+
 End Class
