@@ -333,6 +333,31 @@ Module INPUTMOD
             Case "Show On Visual Report"
                 Dim OnReport As String = String.Join(",", {"Pipe", "Number", "Name", "Data"}.Where(Function(t, k) GetBit((New Integer() {5, 1, 2, 4})(k), Pipe.ShowOnVR) = 1))
                 Return If(OnReport = "", "None", OnReport)
+            Case "Sizing Level"
+                ' Without automated sizing the column is the list's Cost Report.
+                If Not IsAutomatedSizingUsedAny() Then Return If(Pipe.OptimizeFlag = optlevelEnum.optlevelCostReportOnly, "Included", "Not Included")
+                Return Choose(Math.Max(Pipe.OptimizeFlag, 0) + 1, "None", "Dependent Design Case", "Cost Report Only", "Cost Used in Sizing", "None", "Optimized")
+            Case "Pipe Link (d) is dependent", "Pipe Size Range"
+                ' Sized pipes only: LinkData 0 no link, -1 the link basis, else the linked pipe's number.
+                If Pipe.OptimizeFlag <> optlevelEnum.optlevelDiscrete And Pipe.OptimizeFlag <> optlevelEnum.optlevelDependentDesignCase Then Return ""
+                If Heading = "Pipe Size Range" Then Return Pipe.PipeSizeRangeName
+                If Pipe.LinkData = -1 Then Return "Link Basis Pipe"
+                If PipeIndexFromTag(Pipe.LinkData) <= 0 Then Return "No Link"
+                Return CStr(Pipe.LinkData) & If(Pipe.OptimizeFlag = optlevelEnum.optlevelDependentDesignCase, " (d)", "")
+            Case "Constraints"
+                Return If(Pipe.NumConstraints = 0, "None", String.Join(", ", Enumerable.Range(1, Pipe.NumConstraints).Select(Function(k) Pipe.ConstraintName(k))))
+            Case "Zero Cost If Initial"
+                Return If(Pipe.ZeroCostIfOptIsInitial <> 0, "Yes", "No")
+            Case "Cost Databases Used"
+                If Pipe.IsAllCostDBsSelected() Then Return "All Connected"
+                Return If(Pipe.NumCostDBsUsed = 0, "None", String.Join(", ", Enumerable.Range(1, Pipe.NumCostDBsUsed).Select(Function(k) Pipe.CostDBDesc(k))))
+            Case "Material Cost Multiplier", "Installation Cost Multiplier", "Maintenance Cost Multiplier", "Fittings & Losses Cost Multiplier"
+                Dim CostType As optobjCostTypeEnum = Choose(Array.IndexOf({"Material", "Installation", "Maintenance", "Fittings"}, Heading.Split(" "c)(0)) + 1, optobjCostTypeEnum.optobjCostTypeMaterial, optobjCostTypeEnum.optobjCostTypeInstallation, optobjCostTypeEnum.optobjCostTypeMaintenance, optobjCostTypeEnum.optobjCostTypeFittingsLosses)
+                Return ToSTR(Pipe.GetCostMult(CostType)) & If(Pipe.CostMultUnits = "Percent", "%", "")
+            Case "Service Start", "Service End"
+                ' -9999 is a service time not given.
+                Dim ServiceTime As Double = If(Heading = "Service Start", Pipe.ServiceStart, Pipe.ServiceEnd)
+                Return If(ServiceTime = -9999, "None", ToSTR(ServiceTime) & " " & Pipe.ServiceUnits)
         End Select
         Return ""
     End Function

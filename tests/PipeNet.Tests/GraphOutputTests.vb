@@ -1143,4 +1143,41 @@ Public Class GraphOutputTests
         Next
     End Sub
 
+    ' Automated sizing on, full cost, a size range "Range" and a constraint set "Flow": P1's
+    ' window sized with all costs, on Range, under Flow, the link basis, zero cost if initial;
+    ' the Model Data Control's sizing and cost parameters ticked. P1 reads as its window: Optimized,
+    ' Link Basis Pipe, Range, Flow, Yes; P2 (not sized) None, no link or range, no constraint, No;
+    ' both all cost databases, the multipliers 100%, no service times.
+    <Fact>
+    Public Sub ModelDataPipeSizingAndCostColumnsShowThePipesData()
+        BuildModelDataLine()
+        FORMMDI.APS_ANS_SizingMode = aps_ans_sizingmodeEnum.aps_ans_sizingmodeNetwork
+        FORMMDI.costcalcMode = costcalcmodeEnum.costcalcFullCost
+        ReDim PipeSizeRange(1)
+        NumberOfProjectPipeSizeRanges = 1
+        PipeSizeRange(1).Name = "Range"
+        PipeConstraints.CreateConstraintSet("Flow")
+        FORMWorkspace.WorkspacePipeIndex = PipeIndexFromTag(1)
+        Dialogs.Answer(Of PipeForm)(Sub(frm)
+                                        frm.OPT_Optimize_Optimize.Checked = True
+                                        frm.OPT_IncludeCost_All.Checked = True
+                                        frm.LST_SizeRanges.SelectedIndex = 0
+                                        frm.LST_Constraints.SetItemChecked(0, True)
+                                        frm.OPT_Linking_LinkBasis.Checked = True
+                                        frm.CHK_ZeroInitialCost.Checked = True
+                                        frm.BTN_OK.PerformClick()
+                                    End Sub)
+        OpenSpecWindow()
+        Dialogs.Answer(Of InputPreferenceForm)(Sub(frm)
+                                                   Tick(frm.LST_PipeInputs, "Sizing Level", "Pipe Linking", "Pipe Size Range", "Constraint List", "Zero Cost If Intitial", "Cost Databases Used", "Material Multipliers", "Fittings & Losses Multipliers", "Service Start")
+                                                   frm.BTN_OK.PerformClick()
+                                               End Sub)
+        FORMMDI.MNU_ViewModelData()
+        FORMMDI.SetActiveForm(FORMInput)
+        Assert.Empty(Dialogs.Messages)
+        Dim Headers() As String = {"Sizing Level", "Pipe Link", "Pipe Size Range", "Constraints", "Zero Cost", "Cost Databases", "Material Cost", "Fittings & Losses Cost", "Service Start"}
+        Assert.Equal({"Optimized", "Link Basis Pipe", "Range", "Flow", "Yes", "All Connected", "100%", "100%", "None"}, Cells(FORMInput.GRD_PipeInput, 1, Headers))
+        Assert.Equal({"None", "", "", "None", "No", "All Connected", "100%", "100%", "None"}, Cells(FORMInput.GRD_PipeInput, 2, Headers))
+    End Sub
+
 End Class
