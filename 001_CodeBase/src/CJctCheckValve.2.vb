@@ -13,12 +13,12 @@ Partial Friend Class CJctCheckValve
         optJntDir_Only = optlevelEnum.optlevelCostReportOnly
     End Enum
 
-    ' Loss models of the check valve (LossType).
+    ' Loss models of the check valve (LossType), numbered as its window stores them.
     Private Enum checkvalvelossEnum
-        checkvalvelossCurve = 0
-        checkvalvelossCv = 1
-        checkvalvelossKv = 2
-        checkvalvelossK = 3
+        checkvalvelossCurve = 3
+        checkvalvelossCv = 0
+        checkvalvelossKv = 7
+        checkvalvelossK = 1
     End Enum
 
 	'==========================

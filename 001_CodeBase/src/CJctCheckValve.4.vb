@@ -287,11 +287,26 @@ Partial Friend Class CJctCheckValve
 
 
             Case MDVConst.I_ID
-                ' Unlike the other fields, this writes no cells at all when the units are empty.
-                If Not EmptyString(mvarIDUnits) Then
+                ' The valve diameter of a Cv or Kv model, as the window keeps it; two empty cells
+                ' for the other models.
+                If (LossType = modLossType.UserConstant Or LossType = modLossType.KvUserConstant) And UnitsExist(mvarIDUnits) Then
                     ClipString = ClipString & vbTab & ToSTR(mvarID)
                     ClipString = ClipString & vbTab & mvarIDUnits
+                Else
+                    ClipString = ClipString & vbTab & vbTab
                 End If
+
+            Case jctcheckvalvelistItems.jctcheckvalvelistFD
+                ClipString = ClipString & vbTab & If((LossType = modLossType.UserConstant Or LossType = modLossType.KvUserConstant) And FD > 0, ToSTR(FD), "")
+
+            Case jctcheckvalvelistItems.jctcheckvalvelistFL
+                ClipString = ClipString & vbTab & If((LossType = modLossType.UserConstant Or LossType = modLossType.KvUserConstant) And FL > 0, ToSTR(FL), "")
+
+            Case jctcheckvalvelistItems.jctcheckvalvelistSpecialCondition
+                ClipString = ClipString & vbTab & Choose(ParentObj.SpecialCondition + 1, "None", "Failed Closed", "Failed Open")
+
+            Case jctcheckvalvelistItems.jctcheckvalvelistCostDBDesc
+                ClipString = ClipString & vbTab & Trim(JctCostDBDesc)
 
             Case MDVConst.I_PRESSUREFLOW
                 Select Case LossType

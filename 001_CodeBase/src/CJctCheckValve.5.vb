@@ -133,6 +133,16 @@ Partial Friend Class CJctCheckValve
                     .Col = GridCol
                     .Text = "Valve Orientation" & vbNewLine & "Angle"
                     CommonControls.SetGridColAlignment(LocalGrid, 8, GridCol, 1, TextAlignEnum.CenterTop)
+                Case 101
+                    GridCol = GridCol + 1
+                    .Col = GridCol
+                    .Text = "Special" & vbNewLine & "Condition"
+                    CommonControls.SetGridColAlignment(LocalGrid, 5, GridCol, 1, TextAlignEnum.CenterTop)
+                Case 110
+                    GridCol = GridCol + 1
+                    .Col = GridCol
+                    .Text = "Constraints"
+                    CommonControls.SetGridColAlignment(LocalGrid, 2, GridCol, 1, TextAlignEnum.CenterTop)
                 Case 102
                     GridCol = GridCol + 1
                     .Col = GridCol

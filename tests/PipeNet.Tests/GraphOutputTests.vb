@@ -1143,6 +1143,33 @@ Public Class GraphOutputTests
         Next
     End Sub
 
+    ' BuildModelDataLine with a check valve of Cv 25, FD 0.9, FL 0.8 and valve diameter 2 inches
+    ' (set in its window) as J2, its Special Condition, FD, FL and Valve Diameter ticked: each
+    ' value under its own header, and Show On Workspace, ticked after them, Shown.
+    <Fact>
+    Public Sub ModelDataCheckValveRowShowsItsCvValveData()
+        BuildModelDataLine(JunctionTypeEnum.CHECK_VALVE)
+        SolverTests.SetInWindow(Of CheckValveForm)(JctIndexFromTag(2), Sub(f)
+                                                                           f.OPT_Loss_Cv.Checked = True
+                                                                           f.TXT_Loss.Text = "25"
+                                                                           f.TXT_FD.Text = "0.9"
+                                                                           f.TXT_FL.Text = "0.8"
+                                                                           f.TXT_ID.Text = "2"
+                                                                           f.CMB_IDUnits.Text = "inches"
+                                                                           f.BTN_OK.PerformClick()
+                                                                       End Sub)
+        Dialogs.Answer(Of InputPreferenceForm)(Sub(frm)
+                                                   frm.CMB_JunctionTypes.SelectedIndex = frm.CMB_JunctionTypes.AFTListGetIndex(JunctionTypeEnum.CHECK_VALVE)
+                                                   Tick(frm.LST_JctInputs, "Special Condition", "FD", "FL", "Valve Diameter", "Show On Workspace")
+                                                   frm.BTN_OK.PerformClick()
+                                               End Sub)
+        FORMMDI.MNU_ViewModelData()
+        FORMMDI.SetActiveForm(FORMInput)
+        Assert.Empty(Dialogs.Messages)
+        Dim Grid As RENVEVIAGrid = FORMInput.GRDLST_JunctionInput.Single(Function(g) CInt(g.Parent.Tag) = JunctionTypeEnum.CHECK_VALVE)
+        Assert.Equal({"None", "Cv Constant", "25", "0.9", "0.8", "2", "inches", "Shown"}, Cells(Grid, 1, "Special Condition", "Loss Model", "Loss Value", "FD", "FL", "Valve Diam.", "Valve Diam. Units", "Show On Workspace"))
+    End Sub
+
     ' Automated sizing on, full cost, a size range "Range" and a constraint set "Flow": P1's
     ' window sized with all costs, on Range, under Flow, the link basis, zero cost if initial;
     ' the Model Data Control's sizing and cost parameters ticked. P1 reads as its window: Optimized,
