@@ -107,43 +107,59 @@ Module INPUTMOD
     Private Sub WritePipeRow(ByVal Grid As RENVEVIAGrid, ByVal Row As Integer, ByVal PipeIndex As Integer)
         Dim c As Integer
         Dim Pipe As CPipe = PipeObj(PipeIndex)
-        Dim Parent As CPipe = ParentPipe(Pipe.Number)
-        Dim ParentCells(Grid.Cols - 1) As String
         Grid.RowData(Row) = PipeIndex
         Grid.TextMatrix(Row, 0) = CStr(Pipe.Number)
         For c = 1 To Grid.Cols - 1
-            Dim Heading As String = Replace(Grid.TextMatrix(0, c), vbCrLf, " ")
-            Grid.TextMatrix(Row, c) = PipeCellText(Pipe, Heading)
-            ' Whether a pipe is defined is worked out from the model as it stands.
-            If Parent IsNot Nothing Then ParentCells(c) = If(Heading = "Pipe Defined", Grid.TextMatrix(Row, c), PipeCellText(Parent, Heading))
+            Grid.TextMatrix(Row, c) = PipeCellText(Pipe, Replace(Grid.TextMatrix(0, c), vbCrLf, " "))
         Next c
-        ColorMDRow(Grid, Row, If(Parent Is Nothing, Nothing, ParentCells))
+        ColorMDRow(Grid, Row, Function(Level) ParentPipeCells(Grid, Row, Pipe.Number, Level))
     End Sub
 
-    ''' <summary>The pipe as the parent scenario holds it; Nothing in the base scenario and for a pipe the parent lacks.</summary>
-    Private Function ParentPipe(ByVal Number As Integer) As CPipe
-        If ScenarioMgr Is Nothing Then Return Nothing
-        Dim Index As Integer = ScenarioMgr.FindParentArrayIndex(2, Number)
-        If Index = 0 Then Return Nothing
-        Dim DataString As String = ""
-        ScenarioMgr.GetParentPipeInfo(Index, Number, DataString)
+    ''' <summary>
+    ''' The cells of row Row's pipe Number as the current scenario's ancestor Level (1 the parent)
+    ''' holds it; Nothing in the base scenario and for a pipe that ancestor lacks.
+    ''' </summary>
+    Private Function ParentPipeCells(ByVal Grid As RENVEVIAGrid, ByVal Row As Integer, ByVal Number As Integer, ByVal Level As Integer) As String()
+        Dim DataString As String = AncestorData(2, Number, Level)
+        If DataString Is Nothing Then Return Nothing
         Dim Parent As New CPipe
         Parent.ThisIsATempObj = True
         Parent.ParseData(DataString, appNumbers.appNumberCurrent, 0)
-        Return Parent
+        ' Whether a pipe is defined is worked out from the model as it stands.
+        Return Enumerable.Range(0, Grid.Cols).Select(Function(c) If(c = 0 Or Grid.TextMatrix(0, c) = "Pipe" & vbCrLf & "Defined", Grid.TextMatrix(Row, c), PipeCellText(Parent, Replace(Grid.TextMatrix(0, c), vbCrLf, " ")))).ToArray()
     End Function
 
     ''' <summary>
-    ''' The cells of junction JctIndex as the parent scenario holds it, written as a row of Grid
-    ''' that is taken away again; Nothing in the base scenario and for a junction the parent lacks.
+    ''' The data string of junction (ObjType 1) or pipe (2) Number in the current scenario's
+    ''' ancestor Level (1 the parent, 2 the parent's parent...); Nothing in the base scenario, past
+    ''' it and for an object the ancestor lacks. For an ancestor above the parent the scenario
+    ''' manager's parent data is built for the ancestor's child, then set back to the current's.
     ''' </summary>
-    Private Function ParentJctCells(ByVal Grid As RENVEVIAGrid, ByVal JctIndex As Integer) As String()
+    Private Function AncestorData(ByVal ObjType As Integer, ByVal Number As Integer, ByVal Level As Integer) As String
         If ScenarioMgr Is Nothing Then Return Nothing
-        Dim Number As Integer = JctObj(JctIndex).Number
-        Dim Index As Integer = ScenarioMgr.FindParentArrayIndex(1, Number)
-        If Index = 0 Then Return Nothing
-        Dim DataString As String = ""
-        ScenarioMgr.GetParentJctInfo(Index, Number, DataString)
+        Dim Current As Integer = ScenarioMgr.CurrentNumber
+        Dim Child As Integer = Current
+        If Level > 1 Then
+            ScenarioMgr.GetScenarioAncestor(Current, Level - 1, "", Child)
+            If Child = 0 Then Return Nothing
+            ScenarioMgr.BuildParentData(Child)
+        End If
+        Dim Index As Integer = ScenarioMgr.FindParentArrayIndex(ObjType, Number)
+        Dim DataString As String = Nothing
+        If Index > 0 And ObjType = 1 Then ScenarioMgr.GetParentJctInfo(Index, Number, DataString)
+        If Index > 0 And ObjType = 2 Then ScenarioMgr.GetParentPipeInfo(Index, Number, DataString)
+        If Level > 1 Then ScenarioMgr.BuildParentData(Current)
+        Return DataString
+    End Function
+
+    ''' <summary>
+    ''' The cells of junction JctIndex as the current scenario's ancestor Level (1 the parent)
+    ''' holds it, written as a row of Grid that is taken away again; Nothing in the base scenario
+    ''' and for a junction that ancestor lacks.
+    ''' </summary>
+    Private Function ParentJctCells(ByVal Grid As RENVEVIAGrid, ByVal JctIndex As Integer, ByVal Level As Integer) As String()
+        Dim DataString As String = AncestorData(1, JctObj(JctIndex).Number, Level)
+        If DataString Is Nothing Then Return Nothing
         Dim Parent As New CJctCommon
         Parent.InitializeJctType(JctObj(JctIndex).JctType)
         Parent.ThisIsATempObj = True
@@ -161,18 +177,32 @@ Module INPUTMOD
     End Sub
 
     ''' <summary>
-    ''' Row Row in the current scenario's colour (the last of the Model Data Control's scenario
-    ''' colours), each of its cells that differs from ParentCells, the object's cells in the parent
-    ''' scenario, marked as the control's data change type says: 1 the highlight colour, 2 an
-    ''' outline, 3 both.
+    ''' Row Row in a scenario colour of the Model Data Control, each of its cells that differs from
+    ''' the object's cells in that scenario's parent marked as the control's data change type says:
+    ''' 1 the highlight colour, 2 an outline, 3 both. AncestorCells(Level) gives the object's cells
+    ''' in the current scenario's ancestor Level (1 the parent), Nothing where there is none. With
+    ''' Current Scenario Only the row is of the current scenario (the last colour); with All
+    ''' Ancestors, of the nearest scenario from the current one up whose data of the object differs
+    ''' from its parent's (or the base scenario), in its colour: Ancestor #1 the parent's, and the
+    ''' first colour for one past the list.
     ''' </summary>
-    Private Sub ColorMDRow(ByVal Grid As RENVEVIAGrid, ByVal Row As Integer, ByVal ParentCells() As String)
+    Private Sub ColorMDRow(ByVal Grid As RENVEVIAGrid, ByVal Row As Integer, ByVal AncestorCells As Func(Of Integer, String()))
         Dim c As Integer
+        Dim Level As Integer = 0
+        Dim Cells() As String = Enumerable.Range(0, Grid.Cols).Select(Function(k) Grid.TextMatrix(Row, k)).ToArray()
+        Dim ParentCells() As String = AncestorCells(1)
         With MDPref
-            If .NumScenarioColors > 0 Then SetGridCellColor(Grid, .ScenarioColors(.NumScenarioColors), Row, 1, Row, Grid.Cols - 1)
+            If .MDDisplayType = MDDisplayTypeEnum.mddisplaytypeAncentors Then
+                Do While ParentCells IsNot Nothing AndAlso Enumerable.Range(1, Grid.Cols - 1).All(Function(k) ParentCells(k) = Cells(k))
+                    Level = Level + 1
+                    Cells = ParentCells
+                    ParentCells = AncestorCells(Level + 1)
+                Loop
+            End If
+            If .NumScenarioColors > 0 Then SetGridCellColor(Grid, .ScenarioColors(Math.Max(.NumScenarioColors - Level, 1)), Row, 1, Row, Grid.Cols - 1)
             If ParentCells Is Nothing Then Exit Sub
             For c = 1 To Math.Min(Grid.Cols, ParentCells.Length) - 1
-                If ParentCells(c) <> Grid.TextMatrix(Row, c) Then
+                If ParentCells(c) <> Cells(c) Then
                     If .DataChangeType = 1 Or .DataChangeType = 3 Then SetGridCellColor(Grid, .DataChangeColor, Row, c)
                     If .DataChangeType = 2 Or .DataChangeType = 3 Then Grid.DrawOutlineBorder(Row, c, 1)
                 End If
@@ -428,7 +458,7 @@ Module INPUTMOD
                     Dim JctIndex As Integer = CInt(Grid.RowData(GridRow))
                     If JctIndex > 0 Then
                         JctObj(JctIndex).FillMDGrid(JctObj(JctIndex).JctType, GridRow, Grid, 1)
-                        ColorMDRow(Grid, GridRow, ParentJctCells(Grid, JctIndex))
+                        ColorMDRow(Grid, GridRow, Function(Level) ParentJctCells(Grid, JctIndex, Level))
                         Exit Sub
                     End If
                 End If
@@ -467,7 +497,7 @@ Module INPUTMOD
                     If JctObj(j).JctType <> JctType Or JctObj(j).ShowInModelData = 0 Then Continue For
                     JctObj(j).FillMDGrid(JctType, 0, Grid, 0)
                     Dim Row As Integer = Grid.Rows - 1
-                    ColorMDRow(Grid, Row, ParentJctCells(Grid, j))
+                    ColorMDRow(Grid, Row, Function(Level) ParentJctCells(Grid, j, Level))
                 Next
             Next
         End With

@@ -1097,6 +1097,45 @@ Public Class GraphOutputTests
         Assert.Equal(Drawing.Color.Plum, GetGridCellColor(Grid, 0, Length))
     End Sub
 
+    ' BuildModelDataLine, a child scenario "Longer" (P2 95 ft, 80 in the base) and its child
+    ' "Shorter" (P3 25 m, 30 in "Longer"); in "Shorter" the Model Data Control's All Ancestors with
+    ' its default colours: each pipe row in the colour of the scenario its data was last changed in,
+    ' that change highlighted: P3 the current's (white), its length light green; P2 Ancestor #1's
+    ' (wheat), its length light green; P1, the base's data, Ancestor #2's (light blue), no highlight.
+    <Fact>
+    Public Sub ModelDataAllAncestorsColoursEachRowByTheScenarioThatChangedIt()
+        BuildModelDataLine()
+        SystemData.ProjectFluid(1).FluidType = FluidTypeEnum.FluidTypeArrowSingle
+        Dim Api As New AFTAPI.AFTAPIService
+        For Each Change As Object() In {New Object() {"Longer", 2, "95"}, New Object() {"Shorter", 3, "25"}}
+            Dialogs.Answer(Of GeneralOptionsForm)(Sub(f)
+                                                       f.OPT_GeneralOptions_Option2.Checked = True
+                                                       f.BTN_OK.PerformClick()
+                                                   End Sub)
+            Assert.Equal("", Api.AFTAPICreateScenario(ScenarioMgr.CurrentPathName, CStr(Change(0))))
+            Dialogs.Answer(Of PipeForm)(Sub(frm)
+                                            frm.TXT_Length.Text = CStr(Change(2))
+                                            frm.BTN_OK.PerformClick()
+                                        End Sub)
+            FORMWorkspace.WorkspacePipeIndex = PipeIndexFromTag(CInt(Change(1)))
+            OpenSpecWindow()
+        Next
+        Assert.EndsWith("Shorter", ScenarioMgr.CurrentPathName)
+        Dialogs.Answer(Of InputPreferenceForm)(Sub(frm)
+                                                   frm.OPT_DisplayType_AllAncestors.Checked = True
+                                                   frm.BTN_OK.PerformClick()
+                                               End Sub)
+        FORMMDI.MNU_ViewModelData()
+        FORMMDI.SetActiveForm(FORMInput)
+        Assert.Empty(Dialogs.Messages)
+        Dim Grid As RENVEVIAGrid = FORMInput.GRD_PipeInput
+        Dim Length As Integer = ColumnOf(Grid, "Length")
+        Dim Diameter As Integer = ColumnOf(Grid, "Hydraulic Diameter")
+        Assert.Equal({"120", "95", "25"}, Enumerable.Range(1, 3).Select(Function(r) Grid.TextMatrix(r, Length)))
+        Assert.Equal({Drawing.Color.LightBlue, Drawing.Color.Wheat, Drawing.Color.White}, Enumerable.Range(1, 3).Select(Function(r) GetGridCellColor(Grid, r, Diameter)))
+        Assert.Equal({Drawing.Color.LightBlue, Drawing.Color.LightGreen, Drawing.Color.LightGreen}, Enumerable.Range(1, 3).Select(Function(r) GetGridCellColor(Grid, r, Length)))
+    End Sub
+
     ' BuildModelDataLine with a check valve of K 2 (set in its window) as J2, Number of Design
     ' Alerts ticked for the valves: each cell under its own header, the valve's alert count 0,
     ' K Constant and 3.5, the check valve's K Constant and 2.
