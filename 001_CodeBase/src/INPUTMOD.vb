@@ -102,6 +102,8 @@ Module INPUTMOD
             Grid.Rows = Grid.Rows + 1
             WritePipeRow(Grid, Grid.Rows - 1, i)
         Next
+        ' Columns and rows fitted to their text, the header row to its two lines.
+        SizeGridGeneric(Grid, 10, 0, True)
     End Sub
 
     Private Sub WritePipeRow(ByVal Grid As RENVEVIAGrid, ByVal Row As Integer, ByVal PipeIndex As Integer)
@@ -246,6 +248,7 @@ Module INPUTMOD
                 Grid.RowData(Grid.Rows - 1) = i
             End With
         Next
+        SizeGridGeneric(Grid, 10, 0, True)
     End Sub
 
     ''' <summary>
@@ -499,6 +502,7 @@ Module INPUTMOD
                     Dim Row As Integer = Grid.Rows - 1
                     ColorMDRow(Grid, Row, Function(Level) ParentJctCells(Grid, j, Level))
                 Next
+                SizeGridGeneric(Grid, 10, 0, True)
             Next
         End With
     End Sub

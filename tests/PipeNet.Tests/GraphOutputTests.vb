@@ -1246,4 +1246,25 @@ Public Class GraphOutputTests
         Assert.Equal({"None", "", "", "None", "No", "All Connected", "100%", "100%", "None"}, Cells(FORMInput.GRD_PipeInput, 2, Headers))
     End Sub
 
+    ' The Model Data window's two-line headings ("Length" over "Units"): the header row is two
+    ' lines of the grid's font tall, and a screen copy of the Length Units heading has dark text
+    ' in its top half and in its bottom half.
+    <Fact>
+    Public Sub ModelDataHeadingsShowTheirTwoLines()
+        BuildModelDataLine()
+        FORMMDI.SetActiveForm(FORMInput)
+        Dim Grid As RENVEVIAGrid = FORMInput.GRD_PipeInput
+        Dim Col As Integer = ColumnOf(Grid, "Length Units")
+        Assert.InRange(Grid.RowHeight(0), 2 * Grid.Font.Height, 3 * Grid.Font.Height)
+        Application.DoEvents()
+        Grid.Refresh()
+        Dim Cell As New Drawing.Rectangle(Grid.PointToScreen(New Drawing.Point(CInt(Grid.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpLeft, 0, Col)), 0)), New Drawing.Size(Grid.ColWidth(Col), Grid.RowHeight(0)))
+        Using Shot As New Drawing.Bitmap(Cell.Width, Cell.Height)
+            Drawing.Graphics.FromImage(Shot).CopyFromScreen(Cell.Location, Drawing.Point.Empty, Cell.Size)
+            Dim Dark = Function(Top As Integer) Enumerable.Range(Top + 1, Cell.Height \ 2 - 2).Any(Function(y) Enumerable.Range(2, Cell.Width - 4).Any(Function(x) Shot.GetPixel(x, y).GetBrightness() < 0.4F))
+            Assert.True(Dark(0), "top line")
+            Assert.True(Dark(Cell.Height \ 2), "bottom line")
+        End Using
+    End Sub
+
 End Class
