@@ -1097,6 +1097,45 @@ Public Class GraphOutputTests
         Assert.Equal(Drawing.Color.Plum, GetGridCellColor(Grid, 0, Length))
     End Sub
 
+    ' BuildModelDataLine, a child scenario "Longer" (P2 95 ft, 80 in the base) and its child
+    ' "Shorter" (P3 25 m, 30 in "Longer"); in "Shorter" the Model Data Control's All Ancestors with
+    ' its default colours: each pipe row in the colour of the scenario its data was last changed in,
+    ' that change highlighted: P3 the current's (white), its length light green; P2 Ancestor #1's
+    ' (wheat), its length light green; P1, the base's data, Ancestor #2's (light blue), no highlight.
+    <Fact>
+    Public Sub ModelDataAllAncestorsColoursEachRowByTheScenarioThatChangedIt()
+        BuildModelDataLine()
+        SystemData.ProjectFluid(1).FluidType = FluidTypeEnum.FluidTypeArrowSingle
+        Dim Api As New AFTAPI.AFTAPIService
+        For Each Change As Object() In {New Object() {"Longer", 2, "95"}, New Object() {"Shorter", 3, "25"}}
+            Dialogs.Answer(Of GeneralOptionsForm)(Sub(f)
+                                                       f.OPT_GeneralOptions_Option2.Checked = True
+                                                       f.BTN_OK.PerformClick()
+                                                   End Sub)
+            Assert.Equal("", Api.AFTAPICreateScenario(ScenarioMgr.CurrentPathName, CStr(Change(0))))
+            Dialogs.Answer(Of PipeForm)(Sub(frm)
+                                            frm.TXT_Length.Text = CStr(Change(2))
+                                            frm.BTN_OK.PerformClick()
+                                        End Sub)
+            FORMWorkspace.WorkspacePipeIndex = PipeIndexFromTag(CInt(Change(1)))
+            OpenSpecWindow()
+        Next
+        Assert.EndsWith("Shorter", ScenarioMgr.CurrentPathName)
+        Dialogs.Answer(Of InputPreferenceForm)(Sub(frm)
+                                                   frm.OPT_DisplayType_AllAncestors.Checked = True
+                                                   frm.BTN_OK.PerformClick()
+                                               End Sub)
+        FORMMDI.MNU_ViewModelData()
+        FORMMDI.SetActiveForm(FORMInput)
+        Assert.Empty(Dialogs.Messages)
+        Dim Grid As RENVEVIAGrid = FORMInput.GRD_PipeInput
+        Dim Length As Integer = ColumnOf(Grid, "Length")
+        Dim Diameter As Integer = ColumnOf(Grid, "Hydraulic Diameter")
+        Assert.Equal({"120", "95", "25"}, Enumerable.Range(1, 3).Select(Function(r) Grid.TextMatrix(r, Length)))
+        Assert.Equal({Drawing.Color.LightBlue, Drawing.Color.Wheat, Drawing.Color.White}, Enumerable.Range(1, 3).Select(Function(r) GetGridCellColor(Grid, r, Diameter)))
+        Assert.Equal({Drawing.Color.LightBlue, Drawing.Color.LightGreen, Drawing.Color.LightGreen}, Enumerable.Range(1, 3).Select(Function(r) GetGridCellColor(Grid, r, Length)))
+    End Sub
+
     ' BuildModelDataLine with a check valve of K 2 (set in its window) as J2, Number of Design
     ' Alerts ticked for the valves: each cell under its own header, the valve's alert count 0,
     ' K Constant and 3.5, the check valve's K Constant and 2.
@@ -1141,6 +1180,91 @@ Public Class GraphOutputTests
             Assert.True(Lines >= 3, Label.Text)
             Assert.InRange(Label.Height, Lines * Label.Font.GetHeight() * 0.9, Lines * Label.Font.GetHeight() * 1.2)
         Next
+    End Sub
+
+    ' BuildModelDataLine with a check valve of Cv 25, FD 0.9, FL 0.8 and valve diameter 2 inches
+    ' (set in its window) as J2, its Special Condition, FD, FL and Valve Diameter ticked: each
+    ' value under its own header, and Show On Workspace, ticked after them, Shown.
+    <Fact>
+    Public Sub ModelDataCheckValveRowShowsItsCvValveData()
+        BuildModelDataLine(JunctionTypeEnum.CHECK_VALVE)
+        SolverTests.SetInWindow(Of CheckValveForm)(JctIndexFromTag(2), Sub(f)
+                                                                           f.OPT_Loss_Cv.Checked = True
+                                                                           f.TXT_Loss.Text = "25"
+                                                                           f.TXT_FD.Text = "0.9"
+                                                                           f.TXT_FL.Text = "0.8"
+                                                                           f.TXT_ID.Text = "2"
+                                                                           f.CMB_IDUnits.Text = "inches"
+                                                                           f.BTN_OK.PerformClick()
+                                                                       End Sub)
+        Dialogs.Answer(Of InputPreferenceForm)(Sub(frm)
+                                                   frm.CMB_JunctionTypes.SelectedIndex = frm.CMB_JunctionTypes.AFTListGetIndex(JunctionTypeEnum.CHECK_VALVE)
+                                                   Tick(frm.LST_JctInputs, "Special Condition", "FD", "FL", "Valve Diameter", "Show On Workspace")
+                                                   frm.BTN_OK.PerformClick()
+                                               End Sub)
+        FORMMDI.MNU_ViewModelData()
+        FORMMDI.SetActiveForm(FORMInput)
+        Assert.Empty(Dialogs.Messages)
+        Dim Grid As RENVEVIAGrid = FORMInput.GRDLST_JunctionInput.Single(Function(g) CInt(g.Parent.Tag) = JunctionTypeEnum.CHECK_VALVE)
+        Assert.Equal({"None", "Cv Constant", "25", "0.9", "0.8", "2", "inches", "Shown"}, Cells(Grid, 1, "Special Condition", "Loss Model", "Loss Value", "FD", "FL", "Valve Diam.", "Valve Diam. Units", "Show On Workspace"))
+    End Sub
+
+    ' Automated sizing on, full cost, a size range "Range" and a constraint set "Flow": P1's
+    ' window sized with all costs, on Range, under Flow, the link basis, zero cost if initial;
+    ' the Model Data Control's sizing and cost parameters ticked. P1 reads as its window: Optimized,
+    ' Link Basis Pipe, Range, Flow, Yes; P2 (not sized) None, no link or range, no constraint, No;
+    ' both all cost databases, the multipliers 100%, no service times.
+    <Fact>
+    Public Sub ModelDataPipeSizingAndCostColumnsShowThePipesData()
+        BuildModelDataLine()
+        FORMMDI.APS_ANS_SizingMode = aps_ans_sizingmodeEnum.aps_ans_sizingmodeNetwork
+        FORMMDI.costcalcMode = costcalcmodeEnum.costcalcFullCost
+        ReDim PipeSizeRange(1)
+        NumberOfProjectPipeSizeRanges = 1
+        PipeSizeRange(1).Name = "Range"
+        PipeConstraints.CreateConstraintSet("Flow")
+        FORMWorkspace.WorkspacePipeIndex = PipeIndexFromTag(1)
+        Dialogs.Answer(Of PipeForm)(Sub(frm)
+                                        frm.OPT_Optimize_Optimize.Checked = True
+                                        frm.OPT_IncludeCost_All.Checked = True
+                                        frm.LST_SizeRanges.SelectedIndex = 0
+                                        frm.LST_Constraints.SetItemChecked(0, True)
+                                        frm.OPT_Linking_LinkBasis.Checked = True
+                                        frm.CHK_ZeroInitialCost.Checked = True
+                                        frm.BTN_OK.PerformClick()
+                                    End Sub)
+        OpenSpecWindow()
+        Dialogs.Answer(Of InputPreferenceForm)(Sub(frm)
+                                                   Tick(frm.LST_PipeInputs, "Sizing Level", "Pipe Linking", "Pipe Size Range", "Constraint List", "Zero Cost If Intitial", "Cost Databases Used", "Material Multipliers", "Fittings & Losses Multipliers", "Service Start")
+                                                   frm.BTN_OK.PerformClick()
+                                               End Sub)
+        FORMMDI.MNU_ViewModelData()
+        FORMMDI.SetActiveForm(FORMInput)
+        Assert.Empty(Dialogs.Messages)
+        Dim Headers() As String = {"Sizing Level", "Pipe Link", "Pipe Size Range", "Constraints", "Zero Cost", "Cost Databases", "Material Cost", "Fittings & Losses Cost", "Service Start"}
+        Assert.Equal({"Optimized", "Link Basis Pipe", "Range", "Flow", "Yes", "All Connected", "100%", "100%", "None"}, Cells(FORMInput.GRD_PipeInput, 1, Headers))
+        Assert.Equal({"None", "", "", "None", "No", "All Connected", "100%", "100%", "None"}, Cells(FORMInput.GRD_PipeInput, 2, Headers))
+    End Sub
+
+    ' The Model Data window's two-line headings ("Length" over "Units"): the header row is two
+    ' lines of the grid's font tall, and a screen copy of the Length Units heading has dark text
+    ' in its top half and in its bottom half.
+    <Fact>
+    Public Sub ModelDataHeadingsShowTheirTwoLines()
+        BuildModelDataLine()
+        FORMMDI.SetActiveForm(FORMInput)
+        Dim Grid As RENVEVIAGrid = FORMInput.GRD_PipeInput
+        Dim Col As Integer = ColumnOf(Grid, "Length Units")
+        Assert.InRange(Grid.RowHeight(0), 2 * Grid.Font.Height, 3 * Grid.Font.Height)
+        Application.DoEvents()
+        Grid.Refresh()
+        Dim Cell As New Drawing.Rectangle(Grid.PointToScreen(New Drawing.Point(CInt(Grid.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpLeft, 0, Col)), 0)), New Drawing.Size(Grid.ColWidth(Col), Grid.RowHeight(0)))
+        Using Shot As New Drawing.Bitmap(Cell.Width, Cell.Height)
+            Drawing.Graphics.FromImage(Shot).CopyFromScreen(Cell.Location, Drawing.Point.Empty, Cell.Size)
+            Dim Dark = Function(Top As Integer) Enumerable.Range(Top + 1, Cell.Height \ 2 - 2).Any(Function(y) Enumerable.Range(2, Cell.Width - 4).Any(Function(x) Shot.GetPixel(x, y).GetBrightness() < 0.4F))
+            Assert.True(Dark(0), "top line")
+            Assert.True(Dark(Cell.Height \ 2), "bottom line")
+        End Using
     End Sub
 
 End Class
