@@ -274,26 +274,30 @@ Partial Friend Class CurveFitConfigurationForm
                     If PumpConfigDataStatus = ConfigStatus.statusEditing Then Exit Sub
                 End If
                 tempnumychannel = GetNumTableCurves(colDataTypeEnum.colDataTypeEnthalpyTable)
-                For tempColumn = 0 To 9
-                    If tempColumn < tempnumychannel Then
-                        ' Enthalpy columns map to consecutive raw data groups starting at the
-                        ' fluid's first enthalpy group. Up to ten table columns are handled, and
-                        ' unused ones get 0 so the row loop ignores them.
-                        ColYRawDataIndex(FirstEnthalpyCol + tempColumn) = mvarFluidObj.GetEnthalpyTableRawDataFirstCol() + tempColumn
-                    Else
-                        ColYRawDataIndex(FirstEnthalpyCol + tempColumn) = 0
-                    End If
-                Next tempColumn
+                If FirstEnthalpyCol > 0 Then
+                    For tempColumn = 0 To 9
+                        If tempColumn < tempnumychannel Then
+                            ' Enthalpy columns map to consecutive raw data groups starting at the
+                            ' fluid's first enthalpy group. Up to ten table columns are handled, and
+                            ' unused ones get 0 so the row loop ignores them.
+                            ColYRawDataIndex(FirstEnthalpyCol + tempColumn) = mvarFluidObj.GetEnthalpyTableRawDataFirstCol() + tempColumn
+                        Else
+                            ColYRawDataIndex(FirstEnthalpyCol + tempColumn) = 0
+                        End If
+                    Next tempColumn
+                End If
 
                 gridwithincr = GetNumTableCurves(colDataTypeEnum.colDataTypeDensityTable)
-                For tempColumn = 0 To 9
-                    If tempColumn < gridwithincr Then
-                        ' Density groups follow the ten enthalpy groups, as the fluid reads them.
-                        ColYRawDataIndex(FirstDensityCol + tempColumn) = mvarFluidObj.GetDensityTableRawDataFirstCol() + tempColumn
-                    Else
-                        ColYRawDataIndex(FirstDensityCol + tempColumn) = 0
-                    End If
-                Next tempColumn
+                If FirstDensityCol > 0 Then
+                    For tempColumn = 0 To 9
+                        If tempColumn < gridwithincr Then
+                            ' Density groups follow the ten enthalpy groups, as the fluid reads them.
+                            ColYRawDataIndex(FirstDensityCol + tempColumn) = mvarFluidObj.GetDensityTableRawDataFirstCol() + tempColumn
+                        Else
+                            ColYRawDataIndex(FirstDensityCol + tempColumn) = 0
+                        End If
+                    Next tempColumn
+                End If
 
                 If Not RawDataObj Is Nothing Then
                     With RawDataObj

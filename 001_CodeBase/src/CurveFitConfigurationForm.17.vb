@@ -479,22 +479,26 @@ Partial Friend Class CurveFitConfigurationForm
             ' Ten curve slots are reserved for enthalpy and ten for density, matching the ten
             ' pressure rows P1 to P10. A slot beyond the fluid's curve count gets 0, which marks
             ' that grid column as having no raw data.
-            For ColIndex = 0 To 9
-                If ColIndex < EnthCurveCount Then
-                    ColYRawDataIndex(FirstEnthalpyCol + ColIndex) = mvarFluidObj.GetEnthalpyTableRawDataFirstCol + ColIndex
-                Else
-                    ColYRawDataIndex(FirstEnthalpyCol + ColIndex) = 0
-                End If
-            Next ColIndex
+            If FirstEnthalpyCol > 0 Then
+                For ColIndex = 0 To 9
+                    If ColIndex < EnthCurveCount Then
+                        ColYRawDataIndex(FirstEnthalpyCol + ColIndex) = mvarFluidObj.GetEnthalpyTableRawDataFirstCol + ColIndex
+                    Else
+                        ColYRawDataIndex(FirstEnthalpyCol + ColIndex) = 0
+                    End If
+                Next ColIndex
+            End If
             DensityCurveCount = SourceFluidObj.NumPressure_DensityCurves 'Number of curves on which there is data.
-            For ColIndex = 0 To 9
-                If ColIndex < DensityCurveCount Then
-                    ' Density curves take the raw-data columns after the ten enthalpy columns.
-                    ColYRawDataIndex(FirstDensityCol + ColIndex) = mvarFluidObj.GetDensityTableRawDataFirstCol + ColIndex
-                Else
-                    ColYRawDataIndex(FirstDensityCol + ColIndex) = 0
-                End If
-            Next ColIndex
+            If FirstDensityCol > 0 Then
+                For ColIndex = 0 To 9
+                    If ColIndex < DensityCurveCount Then
+                        ' Density curves take the raw-data columns after the ten enthalpy columns.
+                        ColYRawDataIndex(FirstDensityCol + ColIndex) = mvarFluidObj.GetDensityTableRawDataFirstCol + ColIndex
+                    Else
+                        ColYRawDataIndex(FirstDensityCol + ColIndex) = 0
+                    End If
+                Next ColIndex
+            End If
 
             'Load the values from the fluid's RawDataSet into
             'the Config form's rawdataset.
@@ -745,15 +749,18 @@ Partial Friend Class CurveFitConfigurationForm
                 TXT_MinTemp.Text = ToSTR(.MinTemp)
             End If
 
+            ' Each pressure titles its table column, as typing it in the pressure grid does.
             Me.SetupPressEnthGrid()
             For j = 0 To .NumPressure_EnthalpyCurves - 1
                 GRD_PressEnthalpy.TextMatrix(j + 1, 1) = ToSTR(.EnthalpyTablePressurePoint(j))
+                If FirstEnthalpyCol > 0 Then GRD_Data.TextMatrix(0, FirstEnthalpyCol + j) = GetColDataTypeStringForCol(FirstEnthalpyCol + j, True)
             Next j
             If UnitsExist(.Pressure_EnthalpyUnits) Then Found = Change_ComboBox_ListIndex(CMB_PressEnthUnits, .Pressure_EnthalpyUnits, False, False, False)
 
             Me.SetupPressDensityGrid()
             For j = 0 To .NumPressure_DensityCurves - 1
                 GRD_PressDensity.TextMatrix(j + 1, 1) = ToSTR(.DensityTablePressurePoint(j))
+                If FirstDensityCol > 0 Then GRD_Data.TextMatrix(0, FirstDensityCol + j) = GetColDataTypeStringForCol(FirstDensityCol + j, True)
             Next j
             If UnitsExist(.Pressure_DensityUnits) Then Found = Change_ComboBox_ListIndex(CMB_PressDensityUnits, .Pressure_DensityUnits, False, False, False)
 

@@ -534,6 +534,8 @@ Partial Friend Class CurveFitConfigurationForm
 
             Select Case DataType
                 Case colDataTypeEnum.colDataTypeEnthalpyTable
+                    ' A fluid shown with no enthalpy table columns (FirstEnthalpyCol 0) has no curves.
+                    If FirstEnthalpyCol = 0 Then Exit Select
                     ' XY interpolation tables are validated as whole tables. Other fit types only
                     ' need data in the table's grid column.
                     If getCurveType() = curvefittypeEnums.curvefittypeXYInterpolation Then
@@ -556,6 +558,8 @@ Partial Friend Class CurveFitConfigurationForm
                     End If
 
                 Case colDataTypeEnum.colDataTypeDensityTable
+                    ' A fluid shown with no density table columns (FirstDensityCol 0) has no curves.
+                    If FirstDensityCol = 0 Then Exit Select
                     If getCurveType() = curvefittypeEnums.curvefittypeXYInterpolation Then
                         For EnthalpyIndex = 0 To 9
                             If IsDensityTableDataValid(EnthalpyIndex) = True Then

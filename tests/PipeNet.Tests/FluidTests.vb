@@ -183,6 +183,14 @@ Public Class FluidTests
         AddFluid(curvefittypeEnums.curvefittypeXYInterpolation)
         FORMMDI.MNU_DatabaseFluid()
         Assert.Empty(Dialogs.Messages)
+        RunWithGas()
+
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(PipeResults(1).Mdot, 0.181284 * 0.9995, 0.181284 * 1.0005)
+    End Sub
+
+    ' System Properties: the gas of AddFluid picked (with StateModel when given), OK; Analysis, Run.
+    Private Shared Sub RunWithGas(Optional ByVal StateModel As StateModelEnum = 0)
         Dialogs.Answer(Of SystemPropertiesForm_Arrow)(
             Sub(frm)
                 frm.OPT_Database_RENVEVIAStandard.Checked = True
@@ -190,16 +198,53 @@ Public Class FluidTests
                     Item.Selected = (Item.Text = "Gas 44.01")
                 Next
                 frm.BTN_Add.PerformClick()
+                If StateModel > 0 Then frm.CMB_EquationOfState.SelectedIndex = frm.CMB_EquationOfState.AFTListGetIndex(StateModel)
                 frm.BTN_OK.PerformClick()
             End Sub)
         Dialogs.AnswerMessage(DialogResult.Yes)
         Dialogs.AnswerMessage(DialogResult.Yes)
         FORMMDI.MNU_AnalysisFluid()
-
         FORMMDI.MNU_AnalysisRun()
+    End Sub
 
+    ' The gas of AddFluid by Interpolated X-Y Data (no table), then Change Fluid Data and OK with
+    ' nothing changed: its viscosity column keeps its data (0.03 centipoise at 200 deg. F) and the
+    ' run gives the hand flow of FluidOfInterpolatedDataRunsWithItsOwnViscosity, 0.181284 lbm/s.
+    <Fact>
+    Public Sub ChangeFluidDataKeepsTheDataOfAFluidWithNoTables()
+        Dim Viscosity As String = Nothing
+        BuildTwoPressureModel(30, 100, 80, 0.08)
+        AddFluid(curvefittypeEnums.curvefittypeXYInterpolation, Sub(f) f.BTN_ChangeFluidConstants.PerformClick())
+        Dialogs.Answer(Of CurveFitConfigurationForm)(
+            Sub(f)
+                Viscosity = f.GRD_Data.TextMatrix(4, 2)
+                f.BTN_OK.PerformClick()
+                If f.Visible Then f.BTN_Cancel.PerformClick()
+            End Sub)
+        FORMMDI.MNU_DatabaseFluid()
+        Assert.Empty(Dialogs.Messages)
+        RunWithGas()
+
+        Assert.Equal("0.03", Viscosity)
         Assert.True(SolverConverged, SolverMessage)
         Assert.InRange(PipeResults(1).Mdot, 0.181284 * 0.9995, 0.181284 * 1.0005)
+    End Sub
+
+    ' The density table typed: 0.1296, 0.1026, 0.0864 lbm/ft3 at 14.7 psia and 0.2646, 0.2095,
+    ' 0.1764 at 30 psia (0, 200, 400 deg. F).
+    Private Shared Sub TypeDensityTable(ByVal f As CurveFitConfigurationForm)
+        For Each Cell As String() In {New String() {"1", "14.7"}, New String() {"2", "30"}}
+            f.GRD_PressDensity.StartEditing(CInt(Cell(0)), 1)
+            f.GRD_PressDensity.EditText = Cell(1)
+            f.GRD_PressDensity.FinishEditing(True)
+        Next
+        For Each Cell As String() In {New String() {"18", "0.1296", "0.1026", "0.0864"}, New String() {"19", "0.2646", "0.2095", "0.1764"}}
+            For Row As Integer = 3 To 5
+                f.GRD_Data.StartEditing(Row, CInt(Cell(0)))
+                f.GRD_Data.EditText = Cell(Row - 2)
+                f.GRD_Data.FinishEditing(True)
+            Next
+        Next
     End Sub
 
     ' The gas of AddFluid by Interpolated X-Y Data with a density table at 14.7 and 30 psia (0.1296,
@@ -210,36 +255,9 @@ Public Class FluidTests
     <Fact>
     Public Sub DensityTableOfInterpolatedDataIsSolvedWithItsTable()
         BuildTwoPressureModel(30, 100, 80, 0.08)
-        AddFluid(curvefittypeEnums.curvefittypeXYInterpolation, Nothing,
-            Sub(f)
-                For Each Cell As String() In {New String() {"1", "14.7"}, New String() {"2", "30"}}
-                    f.GRD_PressDensity.StartEditing(CInt(Cell(0)), 1)
-                    f.GRD_PressDensity.EditText = Cell(1)
-                    f.GRD_PressDensity.FinishEditing(True)
-                Next
-                For Each Cell As String() In {New String() {"18", "0.1296", "0.1026", "0.0864"}, New String() {"19", "0.2646", "0.2095", "0.1764"}}
-                    For Row As Integer = 3 To 5
-                        f.GRD_Data.StartEditing(Row, CInt(Cell(0)))
-                        f.GRD_Data.EditText = Cell(Row - 2)
-                        f.GRD_Data.FinishEditing(True)
-                    Next
-                Next
-            End Sub)
+        AddFluid(curvefittypeEnums.curvefittypeXYInterpolation, Nothing, AddressOf TypeDensityTable)
         FORMMDI.MNU_DatabaseFluid()
-        Dialogs.Answer(Of SystemPropertiesForm_Arrow)(
-            Sub(frm)
-                For Each Item As ListViewItem In frm.LVW_AvailableFluids.Items
-                    Item.Selected = (Item.Text = "Gas 44.01")
-                Next
-                frm.BTN_Add.PerformClick()
-                frm.CMB_EquationOfState.SelectedIndex = frm.CMB_EquationOfState.AFTListGetIndex(StateModelEnum.StateModelTable)
-                frm.BTN_OK.PerformClick()
-            End Sub)
-        Dialogs.AnswerMessage(DialogResult.Yes)
-        Dialogs.AnswerMessage(DialogResult.Yes)
-        FORMMDI.MNU_AnalysisFluid()
-
-        FORMMDI.MNU_AnalysisRun()
+        RunWithGas(StateModelEnum.StateModelTable)
 
         Assert.True(SolverConverged, SolverMessage)
         Assert.InRange(PipeResults(1).Mdot, 0.188952 * 0.9995, 0.188952 * 1.0005)
@@ -290,6 +308,22 @@ Public Class FluidTests
             End Sub)
         FORMMDI.MNU_DatabaseFluid()
         Assert.Equal({"H @ P=15", "Rho @ P=20"}, Titles)
+    End Sub
+
+    ' The gas of AddFluid with the density table of TypeDensityTable, reopened by Change Fluid Data:
+    ' its density columns (4 and 5 after temperature, viscosity and cp) are titled by their
+    ' pressures.
+    <Fact>
+    Public Sub ReopenedFluidTitlesItsTableColumnsWithTheirPressures()
+        Dim Titles As String() = Nothing
+        AddFluid(curvefittypeEnums.curvefittypeXYInterpolation, Sub(f) f.BTN_ChangeFluidConstants.PerformClick(), AddressOf TypeDensityTable)
+        Dialogs.Answer(Of CurveFitConfigurationForm)(
+            Sub(f)
+                Titles = {f.GRD_Data.TextMatrix(0, 4), f.GRD_Data.TextMatrix(0, 5)}
+                f.BTN_Cancel.PerformClick()
+            End Sub)
+        FORMMDI.MNU_DatabaseFluid()
+        Assert.Equal({"Rho @ P=14.7", "Rho @ P=30"}, Titles)
     End Sub
 
     ' The steam tables against the verification values of the IAPWS-IF97 release (IAPWS R7-97(2012),
