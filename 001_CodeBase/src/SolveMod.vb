@@ -2063,6 +2063,12 @@ Module SolveMod
                 For e = 1 To NumElems
                     ElemMdot(e) = ElementFlow(e, NodeP(ElemFrom(e)), NodeP(ElemTo(e)), ElemFf(e))
                 Next e
+                'a flow or pressure that is not a number (a state the fluid's data give no density or
+                'viscosity for) passes every tolerance test and has not converged
+                If ElemMdot.Any(Function(m) Double.IsNaN(m)) Or NodeP.Any(Function(x) Double.IsNaN(x)) Then
+                    SolverError = SolverErrorEnum.NOT_CONVERGED
+                    Exit Sub
+                End If
                 'a control, relief or check valve not in the state that these pressures call for goes on in that state
                 '(a control valve that has failed open or closed controls again first)
                 StateChanged = False

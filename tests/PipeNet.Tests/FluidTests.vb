@@ -263,6 +263,28 @@ Public Class FluidTests
         Assert.InRange(PipeResults(1).Mdot, 0.188952 * 0.9995, 0.188952 * 1.0005)
     End Sub
 
+    ' The gas of AddFluid given a critical pressure of 50 psia, critical temperature 540.33 deg. F
+    ' (1000 R) and acentric factor 0.2, by the three-parameter state model, from 30 to 14.7 psia
+    ' at 100 deg. F. Hand: Tr 0.55967, B0 -0.98512, B1 -1.82986, Z = 1 + (B0 + 0.2 B1) Pr/Tr =
+    ' -0.448 at 30 psia (0.290 at 14.7): the density at the inlet is negative and there is no
+    ' flow to find. The run is not converged (it was, with a NaN flow).
+    <Fact>
+    Public Sub NegativeDensityOfAStateModelIsNotConverged()
+        BuildTwoPressureModel(30, 100, 80, 0.08)
+        AddFluid(curvefittypeEnums.curvefittypeXYInterpolation, Nothing,
+            Sub(f)
+                For Each Cell As String() In {New String() {"3", "50"}, New String() {"4", "540.33"}, New String() {"5", "0.2"}}
+                    f.GRD_FluidConstants.StartEditing(CInt(Cell(0)), 1)
+                    f.GRD_FluidConstants.EditText = Cell(1)
+                    f.GRD_FluidConstants.FinishEditing(True)
+                Next
+            End Sub)
+        FORMMDI.MNU_DatabaseFluid()
+        RunWithGas(StateModelEnum.StateModelThreeParameter)
+
+        Assert.False(SolverConverged)
+    End Sub
+
     ' The gas of AddFluid by polynomials, then Change Fluid Data: molecular weight 28, OK. The fluid
     ' has no General Equation data, so it is changed with no warning.
     <Fact>
