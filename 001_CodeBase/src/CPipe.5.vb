@@ -14,10 +14,10 @@ Partial Friend Class CPipe
         gpSpecialConditionClosed = 1
     End Enum
 
-    ' Links of pipe data to another pipe.
+    ' Links of pipe data to another pipe (the pipe window stores a link basis pipe as -1).
     Private Enum DataLinkEnums
         LINKPIPENONE = 0
-        LINKPIPEBASIS = 1
+        LINKPIPEBASIS = -1
     End Enum
 
     ' Sizing and cost levels of OptimizeFlag (GlobalMod.optlevelEnum).

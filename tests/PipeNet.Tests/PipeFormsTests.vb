@@ -19,6 +19,33 @@ Public Class PipeFormsTests
         CallByName(Tabs, "SelectedTab", CallType.Let, Ctrl)
     End Sub
 
+    ' Edit, Global Pipe Edit with automated sizing: the edit pipe's window made a link basis pipe,
+    ' the grid's Pipe Link row reads "Link Basis Pipe".
+    <Fact>
+    Public Sub GlobalPipeEditShowsALinkBasisPipe()
+        BuildTwoPressureModel()
+        FORMMDI.APS_ANS_SizingMode = aps_ans_sizingmodeEnum.aps_ans_sizingmodeNetwork
+        Dim Link As String = ""
+        Dialogs.Answer(Of GlobalPipeForm)(
+            Sub(f)
+                f.BTN_OpenSpecWindow.PerformClick()
+                With f.GRD_SpecificPipeChanges
+                    For Row As Integer = 0 To .Rows - 1
+                        If .TextMatrix(Row, 3) = "Pipe Link" Then Link = .TextMatrix(Row, 4)
+                    Next
+                End With
+                f.BTN_Cancel.PerformClick()
+            End Sub)
+        Dialogs.Answer(Of PipeForm)(
+            Sub(frm)
+                frm.OPT_Optimize_Optimize.Checked = True
+                frm.OPT_Linking_LinkBasis.Checked = True
+                frm.BTN_OK.PerformClick()
+            End Sub)
+        FORMMDI.MNU_EditGlobalPipes()
+        Assert.Equal("Link Basis Pipe", Link)
+    End Sub
+
     <Fact>
     Public Sub PipeWindowOkStoresLengthDiameterAndLosses()
         BuildTwoPressureModel()
