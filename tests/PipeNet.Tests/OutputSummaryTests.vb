@@ -1106,4 +1106,49 @@ Public Class OutputSummaryTests
         Assert.Empty(Dialogs.Messages)
     End Sub
 
+    ' A new model as a user makes it: J1 20 psia and J2 14.7 psia, both 70 deg. F, and pipe 1 of 100
+    ' ft x 0.1 ft, each set in its window; Air picked from the standard database in System
+    ' Properties, OK; run. The general list's fluid lines are the database file's air: data from
+    ' 273 to 1000 deg. K, molecular weight 28.97 amu, gas constant 1.9858533 / 28.97 = 0.06855
+    ' Btu/lbm-R.
+    <Fact>
+    Public Sub GeneralListShowsTheFluidPickedInSystemProperties()
+        Dim Api As New AFTAPI.AFTAPIService
+        Assert.Equal("", Api.AFTAPIAddJctByCoords(JunctionTypeEnum.PRESSURE_KNOWN, 1, 100, 100))
+        Assert.Equal("", Api.AFTAPIAddJctByCoords(JunctionTypeEnum.PRESSURE_KNOWN, 2, 400, 100))
+        Assert.Equal("", Api.AFTAPIAddPipe(1, 1, 2))
+        AutoConnectAll(False)
+        For Each Tag As Integer In {1, 2}
+            SetInWindow(Of PressureJctForm)(Tag, Sub(f)
+                                                     f.TXT_Pressure.Text = If(Tag = 1, "20", "14.7")
+                                                     Change_ComboBox_ListIndex(f.CMB_PressureUnits, "psia", False, False, False)
+                                                     f.TXT_Temperature.Text = "70"
+                                                     Change_ComboBox_ListIndex(f.CMB_TemperatureUnits, "deg. F", False, False, False)
+                                                     f.BTN_OK.PerformClick()
+                                                 End Sub)
+        Next
+        Dialogs.Answer(Of PipeForm)(Sub(f)
+                                        f.TXT_Length.Text = "100"
+                                        f.TXT_InnerDiameter.Text = "0.1"
+                                        Change_ComboBox_ListIndex(f.CMB_InnerDiameterUnits, "feet", False, False, False)
+                                        f.BTN_OK.PerformClick()
+                                    End Sub)
+        FORMWorkspace.WorkspacePipeIndex = 1
+        OpenSpecWindow()
+        Dialogs.Answer(Of SystemPropertiesForm_Arrow)(Sub(frm)
+                                                           frm.OPT_Database_RENVEVIAStandard.Checked = True
+                                                           frm.LVW_AvailableFluids.Items.Cast(Of ListViewItem).First(Function(i) i.Text = "Air").Selected = True
+                                                           frm.BTN_Add.PerformClick()
+                                                           frm.BTN_OK.PerformClick()
+                                                       End Sub)
+        Dialogs.AnswerMessage(DialogResult.Yes)
+        FORMMDI.MNU_AnalysisFluid()
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.True(SolverConverged, SolverMessage)
+        Dim Lines = FORMOutput.LST_GeneralOutput.Items.Cast(Of Object).Select(Function(o) o.ToString()).SkipWhile(Function(l) l <> "Fluid: Air")
+        Assert.Equal({"Fluid: Air", "Max Fluid Temperature Data= 1000 deg. K", "Min Fluid Temperature Data= 273 deg. K", "Molecular Weight =28.97 amu", "Gas Constant =0.06855 Btu/lbm-R"}, Lines.Take(5))
+    End Sub
+
 End Class
