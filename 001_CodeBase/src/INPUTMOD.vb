@@ -81,10 +81,11 @@ Module INPUTMOD
     ''' The Pipes grid: the header of the chosen model data parameters (GeneralPipeDataObj), then a
     ''' row for each pipe chosen in the Model Data Control (ShowInModelData), or only row GridRow
     ''' again when it is above 0. A column gets its value by its heading; RowData holds the pipe
-    ''' index.
+    ''' index. The Fittings & Losses grid is filled with it.
     ''' </summary>
     Friend Sub FillMDPipeGrid(ByVal GridRow As Integer)
         If FORMInput Is Nothing Or GeneralPipeDataObj Is Nothing Then Exit Sub
+        FillMDPipeLossGrid()
         Dim Grid As RENVEVIAGrid = FORMInput.GRD_PipeInput
         If GridRow > 0 And GridRow < Grid.Rows Then
             Dim PipeIndex As Integer = CInt(Grid.RowData(GridRow))
@@ -105,6 +106,44 @@ Module INPUTMOD
         ' Columns and rows fitted to their text, the header row to its two lines.
         SizeGridGeneric(Grid, 10, 0, True)
     End Sub
+
+    ''' <summary>
+    ''' The Fittings & Losses grid, a row for each pipe of the Pipes grid: its number, name and total
+    ''' K, then each of its fittings and losses as the Summary of its Fittings & Losses window lists
+    ''' them: the name, the K (times the quantity) and the quantity. RowData holds the pipe index.
+    ''' </summary>
+    Friend Sub FillMDPipeLossGrid()
+        Dim Grid As RENVEVIAGrid = FORMInput.GRD_PipeLossInput
+        Dim Pipes() As Integer = MDPipeOrder.Where(Function(i) PipeObj(i).ShowInModelData <> 0).ToArray()
+        Dim Most As Integer = Pipes.Select(Function(i) PipeObj(i).AddLossObj.NumAddLosses).DefaultIfEmpty(0).Max()
+        Dim Headings() As String = {"Pipe", "Name", "Total K"}.Concat(Enumerable.Range(1, Most).SelectMany(Function(n) {"Fitting/Loss #" & n, "K", "Quantity"})).ToArray()
+        Grid.InitAFTGrid(FORMInput.Name, True)
+        Grid.Rows = 1
+        Grid.Cols = Headings.Length
+        For c As Integer = 0 To Headings.Length - 1
+            Grid.TextMatrix(0, c) = Headings(c)
+        Next
+        ColorMDHeader(Grid)
+        For Each i As Integer In Pipes
+            Grid.AddItem(String.Join(vbTab, {CStr(PipeObj(i).Number), PipeObj(i).Name, Format(PipeObj(i).Losses, "Fixed")}.Concat(Enumerable.Range(1, PipeObj(i).AddLossObj.NumAddLosses).SelectMany(Function(k) PipeLossCells(PipeObj(i), k)))))
+            Grid.RowData(Grid.Rows - 1) = i
+        Next
+        SizeGridGeneric(Grid, 10, 0, True)
+    End Sub
+
+    ''' <summary>
+    ''' The name, K and quantity of loss k of Pipe as its Fittings & Losses window's Summary shows
+    ''' them: an area change with its angle and area ratio, the additional K as Added K value, a
+    ''' flange or a flow dependent K with no number.
+    ''' </summary>
+    Private Function PipeLossCells(ByVal Pipe As CPipe, ByVal k As Integer) As String()
+        With Pipe.AddLossObj
+            If .LossCategory(k) = CAddLoss.addlossCatEnum.addlossCatSpecial Then Return {AddLossMgr.GetSpecialTypeTextFrom(.LossID(k)) & If(.LossID(k) >= CAddLoss.addlossSpecialLossEnum.addlossSpecialLossAdditional, "", ", " & If(.Angle(k) > 179 Or .Angle(k) < 1, "Abrupt", "Angle=" & ToSTR(.Angle(k)) & " deg.") & ", AR=" & ToSTR(.AreaRatio(k))), Format(.CalcSpecialAddLoss(k), "###0.00"), CStr(.Quantity(k))}
+            Dim Item As CAddLoss = AddLossMgr.AddLossItem(.LossIndex(k))
+            Dim LossK As String = If(Item.IsDynamicK Or Item.Category = CAddLoss.addlossCatEnum.addlossCatFlange, GetSpecialOutputText(GetSpecialOutputFlags(3, False)), Format(Item.CalcLossForItem(-1, CSng(Pipe.IDFeet(diaChangeEnum.diaInput))) * .Quantity(k), "###0.00"))
+            Return {Item.GetDisplayName(2, True), LossK, CStr(.Quantity(k))}
+        End With
+    End Function
 
     Private Sub WritePipeRow(ByVal Grid As RENVEVIAGrid, ByVal Row As Integer, ByVal PipeIndex As Integer)
         Dim c As Integer

@@ -1160,6 +1160,23 @@ Public Class GraphOutputTests
         Assert.Equal({"K Constant", "2"}, Cells(GridOf(JunctionTypeEnum.CHECK_VALVE), 1, "Loss Model", "Loss Value"))
     End Sub
 
+    ' BuildModelDataLine, P1 (1.2 inches) given two 90 deg. standard elbows (K 30 fT), a wedge gate
+    ' valve (K 8 fT) and an additional K of 2.5 in its Fittings & Losses window: the Fittings &
+    ' Losses page's row of P1 lists them as the window's summary, fT 0.023 - 0.2 x 0.004 = 0.0222:
+    ' elbows 2 x 30 x 0.0222 = 1.33, valve 8 x 0.0222 = 0.18, total 1.332 + 0.178 + 2.5 = 4.01 (the
+    ' pipe window's); P2 and P3 have none.
+    <Fact>
+    Public Sub ModelDataListsEachPipesFittingsAndLosses()
+        BuildModelDataLine()
+        Dim TotalK As String = PipeFormsTests.PickFittings({"GRD_AddLoss_Bends", "90 deg. (C)", "2"}, {"GRD_AddLoss_Valves", "Fully open (C)", "1"}, {"TXT_AdditionalLoss", "2.5"})
+        FORMMDI.SetActiveForm(FORMInput)
+        Assert.Empty(Dialogs.Messages)
+        Dim Grid As RENVEVIAGrid = FORMInput.GRD_PipeLossInput
+        Assert.Equal({"1", "2", "3"}, FirstColumn(Grid))
+        Assert.Equal({"4.01", "4.01", "Elbow, Standard, 90 deg. (C)", "1.33", "2", "Gate Valve, Fully open (C)", "0.18", "1", "Added K value", "2.50", "1"}, {TotalK}.Concat(Enumerable.Range(2, Grid.Cols - 2).Select(Function(c) Grid.TextMatrix(1, c))))
+        Assert.Equal({"0.00", ""}, Cells(Grid, 2, "Total K", "Fitting/Loss #1"))
+    End Sub
+
     ' The Visual Report of the solved two-pressure model with the pipes' and junctions' first two
     ' results ticked: each label holds its lines one under the other, as tall as its lines.
     <Fact>

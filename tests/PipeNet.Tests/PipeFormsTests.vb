@@ -214,10 +214,11 @@ Public Class PipeFormsTests
     End Sub
 
     ' The pipe window's Fittings & Losses: each pick (a grid's name, an item, its quantity) is typed
-    ' in its grid through the grid's AfterEdit handler, as the window's own summary delete calls it
-    ' after setting the cell (the grid stand-in's editor does not open on an outline item row), and
-    ' both windows are OK'd. Gives the pipe window's total K after the fittings window.
-    Private Shared Function PickFittings(ByVal ParamArray Picks As String()()) As String
+    ' in the item's first row of its grid through the grid's AfterEdit handler, as the window's own
+    ' summary delete calls it after setting the cell (the grid stand-in's editor does not open on an
+    ' outline item row), a pick of a box's name and a text is typed in the box, and both windows are
+    ' OK'd. Gives the pipe window's total K after the fittings window.
+    Friend Shared Function PickFittings(ByVal ParamArray Picks As String()()) As String
         Dim TotalK As String = ""
         Dialogs.Answer(Of PipeForm)(
             Sub(frm)
@@ -229,12 +230,14 @@ Public Class PipeFormsTests
         Dialogs.Answer(Of AddLossPipeForm)(
             Sub(frm)
                 For Each Pick As String() In Picks
+                    If Pick.Length = 2 Then CType(CallByName(frm, Pick(0), CallType.Get), TextBox).Text = Pick(1) : Continue For
                     Dim Grid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic = CType(CallByName(frm, Pick(0), CallType.Get), C1.Win.C1FlexGrid.Classic.C1FlexGridClassic)
                     ShowTabOf(Grid, frm.TAB_Losses)
                     For Row As Integer = 1 To Grid.Rows - 1
                         If Grid.TextMatrix(Row, 0) = Pick(1) Then
                             Grid.TextMatrix(Row, 1) = Pick(2)
                             GetType(AddLossPipeForm).GetMethod(Pick(0) & "_AfterEdit", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm, {Grid, New C1.Win.C1FlexGrid.RowColEventArgs(Row, 1)})
+                            Exit For
                         End If
                     Next
                 Next
