@@ -615,7 +615,15 @@ Partial Class OutputForm
     End Sub
 
     Private Sub GRD_TransientPipeMaxMin_DoubleClick(eventSender As Object, eventArgs As EventArgs) Handles GRD_TransientPipeMaxMin.DoubleClick
-
+        ' A Max or Min column's header changes its parameter's units as the pipe transient table's
+        ' header does: the n-th number parameter of the transient list takes six columns (Max, Time,
+        ' Station, Min, Time, Station); the Time and Station columns have no units.
+        With GRD_TransientPipeMaxMin
+            If .MouseDownRow <> 0 Or .MouseDownCol < 1 Or (.MouseDownCol - 1) Mod 3 <> 0 Then Exit Sub
+            GRD_TransientPipeOutput.MouseDownRow = 0
+            GRD_TransientPipeOutput.MouseDownCol = OutputData.DisplayOrderPipeTrans(Enumerable.Range(1, Math.Min(OutputData.NumPipeTransParamsUsed, OutputData.DisplayOrderPipeTrans.GetUpperBound(0))).Where(Function(c) Not PipeTransOutputParams(OutputData.DisplayOrderPipeTrans(c).ParamID).TextOnlyOutput).ElementAt((.MouseDownCol - 1) \ 6)).GridColumn
+            GRD_TransientPipeOutput_DoubleClick(GRD_TransientPipeOutput, New System.EventArgs())
+        End With
     End Sub
     Private Sub GRD_TransientPipeMaxMin_MouseDown(eventSender As Object, eventArgs As MouseEventArgs) Handles GRD_TransientPipeMaxMin.MouseDown
         CType(eventSender, Control).Focus()

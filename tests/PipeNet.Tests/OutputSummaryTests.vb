@@ -1078,6 +1078,33 @@ Public Class OutputSummaryTests
         Assert.Empty(Dialogs.Messages)
     End Sub
 
+    ' The valve line's time run: the Max/Min table sorted by the Time of Min P Static Out (pipe 3
+    ' first), then Max P Static In's header double-clicked, kPa: its Max and Min columns show each
+    ' row's (pipe's) own value before x 6.894757, every other cell stays.
+    <Fact>
+    Public Sub MaxMinTableHeaderDoubleClickChangesItsParametersUnits()
+        RunValveLineTimeRun()
+        Dim Grid As RENVEVIAGrid = FORMOutput.GRD_TransientPipeMaxMin
+        PressCell(Grid, 1, GraphOutputTests.ColumnOf(Grid, "Min P Static Out") + 1)
+        FORMMenus.tb_Output_SortOutput.PerformClick()
+        Dim Col As Integer = GraphOutputTests.ColumnOf(Grid, "Max P Static In")
+        Dim Before = Enumerable.Range(1, Grid.Rows - 1).ToDictionary(Function(r) CStr(Grid.RowData(r)), Function(r) Enumerable.Range(0, Grid.Cols).Select(Function(c) Grid.TextMatrix(r, c)).ToArray())
+        Dialogs.Answer(Of UnitChangeForm)(Sub(f)
+                                              f.LST_Units.SelectedIndex = f.LST_Units.FindStringExact("kPa")
+                                              f.BTN_OK.PerformClick()
+                                          End Sub)
+        PressCell(Grid, 0, Col)
+        GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Grid, {EventArgs.Empty})
+        Assert.EndsWith("(kPa)", Grid.TextMatrix(0, Col)) : Assert.EndsWith("(kPa)", Grid.TextMatrix(0, Col + 3))
+        For r As Integer = 1 To Grid.Rows - 1
+            For c As Integer = 0 To Grid.Cols - 1
+                Dim Old As String = Before(CStr(Grid.RowData(r)))(c)
+                If c = Col Or c = Col + 3 Then Assert.InRange(CDbl(Grid.TextMatrix(r, c)), CDbl(Old) * 6.894757 - 0.06, CDbl(Old) * 6.894757 + 0.06) Else Assert.Equal(Old, Grid.TextMatrix(r, c))
+            Next
+        Next
+        Assert.Empty(Dialogs.Messages)
+    End Sub
+
     ' Air from 20 psia (J1, "D") through valves J2 ("B", Cv 25) and J3 ("A", Cv 5) to 14.7 psia
     ' (J4, "C"), run. On the valves' page the Name column dragged past Mass Flow Rate, dP Stag.
     ' Total and P Stag. In; then the All Junctions table sorted by Name: A, B, C, D (J3, J2, J4,
