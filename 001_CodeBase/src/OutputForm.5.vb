@@ -621,7 +621,7 @@ Partial Class OutputForm
         With GRD_TransientPipeMaxMin
             If .MouseDownRow <> 0 Or .MouseDownCol < 1 Or (.MouseDownCol - 1) Mod 3 <> 0 Then Exit Sub
             GRD_TransientPipeOutput.MouseDownRow = 0
-            GRD_TransientPipeOutput.MouseDownCol = OutputData.DisplayOrderPipeTrans(Enumerable.Range(1, Math.Min(OutputData.NumPipeTransParamsUsed, OutputData.DisplayOrderPipeTrans.GetUpperBound(0))).Where(Function(c) Not PipeTransOutputParams(OutputData.DisplayOrderPipeTrans(c).ParamID).TextOnlyOutput).ElementAt((.MouseDownCol - 1) \ 6)).GridColumn
+            GRD_TransientPipeOutput.MouseDownCol = OutputData.DisplayOrderPipeTrans(MaxMinParams()((.MouseDownCol - 1) \ 6)).GridColumn
             GRD_TransientPipeOutput_DoubleClick(GRD_TransientPipeOutput, New System.EventArgs())
         End With
     End Sub

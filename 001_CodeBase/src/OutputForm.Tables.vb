@@ -158,7 +158,7 @@ Partial Friend Class OutputForm
                 ' text ones) takes six adjacent columns: its Max, the Max's Time and Station, then
                 ' the same for its Min. Ceiling(SortCol / 6) counts the number parameters, columns
                 ' 1 to 6 the first, 7 to 12 the second.
-                PipeTransientIND = Enumerable.Range(1, Math.Min(COMPDATA.OutputData.NumPipeTransParamsUsed, COMPDATA.OutputData.DisplayOrderPipeTrans.GetUpperBound(0))).Where(Function(c) Not COMPDATA.PipeTransOutputParams(COMPDATA.OutputData.DisplayOrderPipeTrans(c).ParamID).TextOnlyOutput).ElementAt(CInt(Math.Ceiling(SortCol / 6)) - 1)
+                PipeTransientIND = MaxMinParams()(CInt(Math.Ceiling(SortCol / 6)) - 1)
                 If (GridData.Rows > 100) Then
                     WorkingFormDialog.LBL_Info.Text = "Sorting Pipe Transient Max/Min Table by " & COMPDATA.PipeTransOutputParams(COMPDATA.OutputData.DisplayOrderPipeTrans(PipeTransientIND).ParamID).HeaderNoUnits
                     WorkingFormDialog.Show()

@@ -189,6 +189,17 @@ Partial Module SolveMod
     End Sub
 
     ''' <summary>
+    ''' The parameters of the pipe transient max/min table, six columns each in this order: the
+    ''' indexes in OutputData.DisplayOrderPipeTrans of the Pipe Transient list's parameters but the
+    ''' text ones (the name).
+    ''' </summary>
+    Friend Function MaxMinParams() As Integer()
+        Dim Order() As OutputDisplayStruct = OutputData.DisplayOrderPipeTrans
+        Dim NumParams As Integer = If(Order Is Nothing, 0, Math.Min(OutputData.NumPipeTransParamsUsed, Order.GetUpperBound(0)))
+        Return Enumerable.Range(1, NumParams).Where(Function(c) Not PipeTransOutputParams(Order(c).ParamID).TextOnlyOutput).ToArray()
+    End Function
+
+    ''' <summary>
     ''' The pipe transient max/min table of a time simulation: for each pipe shown (RowData its
     ''' index) and each parameter of the Pipe Transient list but the text ones (the name) six
     ''' columns, the largest value over the written steps, its time and the pipe end the parameter
@@ -197,8 +208,7 @@ Partial Module SolveMod
     Private Sub FillTransientMaxMinTable(ByVal Grid As RENVEVIAGrid)
         Dim Order() As OutputDisplayStruct = OutputData.DisplayOrderPipeTrans
         Dim Objs() As Integer = ShownOutputObjs(PipeOutputOrder, True)
-        Dim NumParams As Integer = If(Order Is Nothing, 0, Math.Min(OutputData.NumPipeTransParamsUsed, Order.GetUpperBound(0)))
-        Dim Numbers() As Integer = Enumerable.Range(1, NumParams).Where(Function(c) Not PipeTransOutputParams(Order(c).ParamID).TextOnlyOutput).ToArray()
+        Dim Numbers() As Integer = MaxMinParams()
         Dim Steps() As Integer = TransientOutputSteps()
         Dim Values() As Double = Nothing
 

@@ -763,7 +763,7 @@ End Sub
         ' The Max/Min table's Max and Min columns of the parameter (six columns for each number
         ' parameter before it in the list), each row's pipe from its RowData, as the table finds them.
         With FORMOutput.GRD_TransientPipeMaxMin
-            lastDisplayCol = 6 * Enumerable.Range(1, Me.DisplayOrderIndex - 1).Count(Function(c) Not COMPDATA.PipeTransOutputParams(COMPDATA.OutputData.DisplayOrderPipeTrans(c).ParamID).TextOnlyOutput) + 1
+            lastDisplayCol = 6 * Array.IndexOf(MaxMinParams(), Me.DisplayOrderIndex) + 1
             For Each col As Integer In {lastDisplayCol, lastDisplayCol + 3}
                 .TextMatrix(0, col) = If(col = lastDisplayCol, "Max ", "Min ") & COMPDATA.PipeTransOutputParams(paramId).HeaderNoUnits & vbCrLf & "(" & newUnits & ")"
                 For rowIndex = 1 To .Rows - 1
