@@ -30,6 +30,7 @@ Partial Module SolveMod
         kVolume
         kMass
         kEnergy
+        kConductivity
     End Enum
 
     ''' <summary>
@@ -83,6 +84,8 @@ Partial Module SolveMod
                 F = Convert_To_lbm(Units)
             Case ValueKindEnum.kEnergy
                 Return Value * Convert_To_kW_hr("Btu") / Convert_To_kW_hr(Units)
+            Case ValueKindEnum.kConductivity
+                F = Convert_To_Btu_p_hr_ft_R(Units)
             Case Else
                 Return Value
         End Select
@@ -159,7 +162,13 @@ Partial Module SolveMod
                 Case PipeOutputParameters.OUT_PIPE_MACH_AVG : Return (.Mach1 + .Mach2) / 2
                 Case PipeOutputParameters.OUT_PIPE_FF : Return .Ff
                 Case PipeOutputParameters.OUT_PIPE_RN_IN, PipeOutputParameters.OUT_PIPE_RN_OUT, PipeOutputParameters.OUT_PIPE_RN_AVG : Return .Re
-                Case PipeOutputParameters.OUT_PIPE_Z_IN, PipeOutputParameters.OUT_PIPE_Z_OUT, PipeOutputParameters.OUT_PIPE_Z_AVG : Return 1
+                Case PipeOutputParameters.OUT_PIPE_Z_IN : Return GasZ(.PStatic1, .TStatic1)
+                Case PipeOutputParameters.OUT_PIPE_Z_OUT : Return GasZ(.PStatic2, .TStatic2)
+                Case PipeOutputParameters.OUT_PIPE_Z_AVG : Return GasZ((.PStatic1 + .PStatic2) / 2, (.TStatic1 + .TStatic2) / 2)
+                'the gas's conductivity (FluidConductivity, Btu/sec-ft-R) in Btu/hr-ft-R
+                Case PipeOutputParameters.OUT_PIPE_KT_IN : Kind = ValueKindEnum.kConductivity : Return FluidConductivity(.TStatic1, .PStatic1) * 3600
+                Case PipeOutputParameters.OUT_PIPE_KT_OUT : Kind = ValueKindEnum.kConductivity : Return FluidConductivity(.TStatic2, .PStatic2) * 3600
+                Case PipeOutputParameters.OUT_PIPE_KT_AVG : Kind = ValueKindEnum.kConductivity : Return FluidConductivity((.TStatic1 + .TStatic2) / 2, (.PStatic1 + .PStatic2) / 2) * 3600
                 Case PipeOutputParameters.OUT_PIPE_GAMMA_IN, PipeOutputParameters.OUT_PIPE_GAMMA_OUT, PipeOutputParameters.OUT_PIPE_GAMMA_AVG : Return FluidGamma
                 Case PipeOutputParameters.OUT_PIPE_KF : Return SafeDiv(.Ff * L, PipeObj(p).IDFeet(diaChangeEnum.diaSolverReduced))
                 Case PipeOutputParameters.OUT_PIPE_KC : Return .KFittings

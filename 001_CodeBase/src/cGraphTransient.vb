@@ -122,7 +122,7 @@ Friend Class cGraphTransient
                 mvarFactorYY2 = Convert_From_lbm_ft3((YUnitsY2))
             Case GraphProfileEnum.GraphProfileEnthalpyStagnation, _
                     GraphProfileEnum.GraphProfileEnthalpyStatic
-                mvarFactorYY2 = Convert_To_Btu_p_lbm((YUnitsY2))
+                mvarFactorYY2 = Convert_From_Btu_p_lbm((YUnitsY2))
             Case GraphProfileEnum.GraphProfileMassFlowrate
                 mvarFactorYY2 = Convert_from_lbm_s((YUnitsY2))
             Case GraphProfileEnum.GraphProfileSpecificHeat
@@ -167,7 +167,7 @@ Friend Class cGraphTransient
                 FactorY = Convert_From_lbm_ft3((YUnits))
             Case GraphProfileEnum.GraphProfileEnthalpyStagnation, _
                     GraphProfileEnum.GraphProfileEnthalpyStatic
-                FactorY = Convert_To_Btu_p_lbm((YUnits))
+                FactorY = Convert_From_Btu_p_lbm((YUnits))
             Case GraphProfileEnum.GraphProfileMassFlowrate
                 FactorY = Convert_from_lbm_s((YUnits))
             Case GraphProfileEnum.GraphProfileSpecificHeat
@@ -681,7 +681,7 @@ Friend Class cGraphTransient
                                         ' step (the solution in memory is its last).
                                         PipeValue = TempOffSetY + TempFactorY * GetSingleValue(paramValEnum.paramValAnimateOutfile, PipeIndex, x1, TempOutputParameter, 0)
                                     Else
-                                        PipeValue = TempOffSetY + TempFactorY * GetInternalParameter(PipeIndex, x1, TempOutputParameter)
+                                        PipeValue = TempOffSetY + TempFactorY * GetSingleValue(ProfilePlots(XPipeCount), PipeIndex, x1, TempOutputParameter, TimeStep)
                                     End If
 
                                 ElseIf ProfilePlots(XPipeCount) = paramValEnum.paramValDesignAlertMax OrElse ProfilePlots(XPipeCount) = paramValEnum.paramValDesignAlertMin Then
@@ -1012,8 +1012,8 @@ Friend Class cGraphTransient
     ''' <summary>
     ''' Station n (0 to NumCompSections) of a pipe. The stations split the pipe into equal
     ''' sections, so X is n sections' length from the pipe's start. This program's steady solver
-    ''' keeps results at the pipe ends only (one section): station 0 is the inlet and the last
-    ''' station the outlet, in the solver's units; what it doesn't keep is NaN (no value).
+    ''' keeps results at the pipe ends only (one section), which the profile reads as the Output
+    ''' window's pipe table does (GetSingleValue): a station between them has no value (NaN).
     ''' </summary>
     Private ReadOnly Property InternalPipeResults(ByVal PipeIndex As Integer, ByVal n As Long) As InternalPipeStation
         Get
@@ -1029,17 +1029,6 @@ Friend Class cGraphTransient
                 .ReNum = Single.NaN : .A = Single.NaN : .cp = Single.NaN
                 .T_o = Single.NaN : .T = Single.NaN : .V = Single.NaN : .mu = Single.NaN : .Q = Single.NaN
                 .wallTemp = Single.NaN : .OuterSurfTemp = Single.NaN
-                If PipeIndex <= SolveMod.PipeResults.GetUpperBound(0) AndAlso (n = 0 Or n = GlobalMod.PipeObj(PipeIndex).NumCompSections) Then
-                    Dim R As SolveMod.PipeResultInfo = SolveMod.PipeResults(PipeIndex)
-                    If n = 0 Then
-                        .Po = CSng(R.PStag1) : .p = CSng(R.PStatic1) : .T_o = CSng(R.TStag1) : .T = CSng(R.TStatic1)
-                        .rho = CSng(R.Rho1) : .V = CSng(R.Vel1) : .M = CSng(R.Mach1) : .A = CSng(R.Sonic1)
-                    Else
-                        .Po = CSng(R.PStag2) : .p = CSng(R.PStatic2) : .T_o = CSng(R.TStag2) : .T = CSng(R.TStatic2)
-                        .rho = CSng(R.Rho2) : .V = CSng(R.Vel2) : .M = CSng(R.Mach2) : .A = CSng(R.Sonic2)
-                    End If
-                    .ReNum = CSng(R.Re) : .F = CSng(R.Ff)
-                End If
             End With
             Return Station
         End Get
@@ -1281,6 +1270,8 @@ Friend Class cGraphTransient
         Else
             PipeValue = GetInternalParameter(PipeIndex, PipeSeg, OutputParameter)
         End If
+        ' A value the results have no source for (N/A, no solution) is no point, as NaN is.
+        If Not PipeValue > GetSpecialOutputFlags(0, True) Then PipeValue = Single.NaN
 
         GetSingleValue = PipeValue
 

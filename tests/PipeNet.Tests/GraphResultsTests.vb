@@ -503,4 +503,64 @@ Public Class GraphResultsTests
         Assert.Equal("Temperature Stagnation|Flow Length (feet)              : 500.00|Temperature Stagnation (deg. F) : 68.00", Replace(Replace(Tip, ChrW(160), " "), vbCrLf, "|"))
     End Sub
 
+
+    ' Profile of pipe 1 (the database's air by Redlich-Kwong, picked in System Properties, at 68
+    ' deg. F, 527.67 R, 14.8 to 14.7 psia through 1000 ft of 0.05 ft) with each fluid state
+    ' parameter picked in the tree's Parameter cell (and kJ/kg in the Units cell): inlet and outlet
+    ' as the Output window's pipe table gives them. Hand: Tc 132.5 K, Pc 3.77 MPa give Z =
+    ' 0.999473 and 0.999477 (vapour root of Z^3 - Z^2 + (A - B - B^2) Z - A B), rho_o = Po / (Z R
+    ' To) = 0.075755 and 0.075243 lbm/ft3 (R 53.343); laminar isothermal p1^2 - p2^2 = Z R T / gc
+    ' (64 G mu L / D^2 + 2 G^2 ln(p1/p2)), mu 0.01813 cP, gives 4.4043E-4 lbm/sec and Q = mdot /
+    ' rho = 0.0058139 and 0.0058534 ft3/sec; cp of air 1.005 kJ/kg-K = 0.24004 Btu/lbm-R, h = cp T
+    ' = 294.62 kJ/kg; mu = 0.04386 lbm/hr-ft; k = mu cv (1.32 + 1.77 R / cv) = 0.01525 Btu/hr-ft-R
+    ' (tables 0.0145). A pipe without heat transfer has no wall temperature: no point is drawn.
+    <Fact>
+    Public Sub ProfileOfTheFluidStateParametersGivesTheirPipeValues()
+        BuildTwoPressureModel()
+        Dialogs.Answer(Of SystemPropertiesForm_Arrow)(Sub(f)
+                                                          f.OPT_Database_RENVEVIAStandard.Checked = True
+                                                          f.LVW_AvailableFluids.Items.Cast(Of ListViewItem)().Single(Function(i) i.Text = "Air").Selected = True
+                                                          f.BTN_Add.PerformClick()
+                                                          f.BTN_OK.PerformClick()
+                                                      End Sub)
+        Dialogs.AnswerMessage(DialogResult.Yes)
+        FORMMDI.MNU_AnalysisFluid()
+        Dialogs.Answer(Of SystemPropertiesForm_Arrow)(Sub(f)
+                                                          f.CMB_EquationOfState.SelectedIndex = f.CMB_EquationOfState.AFTListGetIndex(StateModelEnum.StateModelRedlichKwong)
+                                                          f.BTN_OK.PerformClick()
+                                                      End Sub)
+        FORMMDI.MNU_AnalysisFluid()
+        RunAndShowGraphs()
+        ProfileOf(0)
+        Dim Tree As DevExpress.XtraTreeList.TreeList = FORMGraphData.tvw_ProfileParameters.tvw_Params
+        Dim Pick = Sub(Column As DevExpress.XtraTreeList.Columns.TreeListColumn, Text As String)
+                       Tree.FocusedNode = Tree.Nodes(0)
+                       GetType(DevExpress.XtraTreeList.TreeList).GetMethod("ShowEditorAt", Hidden).Invoke(Tree, {Tree.Nodes(0), Column})
+                       Dim Editor As ComboBox = CType(Tree.ActiveEditor, ComboBox)
+                       Editor.SelectedIndex = Editor.Items.Cast(Of Object).ToList().FindIndex(Function(i) Editor.GetItemText(i) = Text)
+                       Tree.CloseEditor()
+                   End Sub
+        Dim Profile = Function(Parameter As String, Units As String) As List(Of DevExpress.XtraCharts.SeriesPoint)
+                          Pick(FORMGraphData.tvw_ProfileParameters.clParameter, Parameter)
+                          If Units <> "" Then Pick(FORMGraphData.tvw_ProfileParameters.clUnitsDisp, Units)
+                          FORMGraphData.btn_Apply.PerformClick()
+                          Return Points(FORMGraph.GRA_Data.Series(0))
+                      End Function
+        ' parameter, units, inlet, outlet, relative tolerance
+        For Each Hand As Object() In {New Object() {"Compressibility Factor", "", 0.999473, 0.999477, 0.000002},
+                                      New Object() {"Density Stagnation", "", 0.075755, 0.075243, 0.0001},
+                                      New Object() {"Volumetric Flow Rate", "", 0.0058139, 0.0058534, 0.003},
+                                      New Object() {"Specific Heat Constant Pressure", "", 0.24004, 0.24004, 0.003},
+                                      New Object() {"Enthalpy Static", "kJ/kg", 294.62, 294.62, 0.003},
+                                      New Object() {"Viscosity", "", 0.04386, 0.04386, 0.003},
+                                      New Object() {"Conductivity Thermal", "", 0.01525, 0.01525, 0.003}}
+            Dim Line As List(Of DevExpress.XtraCharts.SeriesPoint) = Profile(CStr(Hand(0)), CStr(Hand(1)))
+            Assert.False(Line.First().IsEmpty Or Line.Last().IsEmpty, CStr(Hand(0)))
+            Assert.InRange(Line.First().Values(0) / CDbl(Hand(2)), 1 - CDbl(Hand(4)), 1 + CDbl(Hand(4)))
+            Assert.InRange(Line.Last().Values(0) / CDbl(Hand(3)), 1 - CDbl(Hand(4)), 1 + CDbl(Hand(4)))
+        Next
+        Assert.All(Profile("Temperature Wall", ""), Sub(p) Assert.True(p.IsEmpty))
+        Assert.Single(Dialogs.Messages) ' System Properties' question: the junctions take the air
+    End Sub
+
 End Class
