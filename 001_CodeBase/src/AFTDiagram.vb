@@ -383,6 +383,7 @@ Friend Class AFTDiagram
     Private mPageNumber As Integer
     Private mCustomIndex As Integer
     Private mCustomRow As Integer
+    Private mCustomPages As Integer
     ' The first grid column of the band being printed (column 0 leads every band).
     Private mCustomCol As Integer = 1
 
@@ -445,7 +446,20 @@ Friend Class AFTDiagram
         Dim Columns As Integer = 1
         Dim Rows As Integer = 1
         If RENVEVIACustomPagePrinting Then
-            Column = mPageNumber + 1
+            ' The pages run down one column. The first page counts them all on its own graphics
+            ' clipped to nothing, so each page reads its number of the whole.
+            If mPageNumber = 0 Then
+                mCustomPages = 0
+                e.Graphics.SetClip(Rectangle.Empty)
+                Do
+                    mCustomPages += 1
+                    PrintCustomPage(Page)
+                Loop While Page.HasMorePages AndAlso (RENVEVIAMaxPrintPages < 0 OrElse mCustomPages < RENVEVIAMaxPrintPages)
+                e.Graphics.ResetClip()
+                ResetPrintCounters()
+            End If
+            Row = mPageNumber + 1
+            Rows = mCustomPages
             PrintCustomPage(Page)
         Else
             ' The diagram is tiled as the base view does: row by row, PrintScale to the page.

@@ -64,7 +64,7 @@ Public Class PrintTests
     End Function
 
     ' The pipe table of the Output window on its page, its inlet velocity as the window shows it,
-    ' 2.9605 ft/s (hand 2.94).
+    ' 2.9605 ft/s (hand 2.94); each of the two pages reads its number of the whole.
     <Fact>
     Public Sub PrintPreviewOfTheOutputWindow()
         BuildTwoPressureModel()
@@ -73,6 +73,7 @@ Public Class PrintTests
         Dim Velocity As String = Grid.TextMatrix(1, Enumerable.Range(1, Grid.Cols - 1).First(Function(c) Grid.TextMatrix(0, c).StartsWith("Vel. In")))
         Assert.InRange(CDbl(Velocity), 2.94 * 0.99, 2.94 * 1.01)
         Dim Pages As String() = PreviewAndPrint()
+        Assert.Equal({"Page 1,1 of 1x2", "Page 1,2 of 1x2"}, Pages.Select(Function(p) p.Split(CChar(vbLf))(0)))
         Dim PipePage As String = Pages.Single(Function(p) p.Contains("Vel. In"))
         Assert.Contains(Velocity, PipePage.Split(CChar(vbLf)))
     End Sub
