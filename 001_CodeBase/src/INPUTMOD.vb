@@ -310,6 +310,8 @@ Module INPUTMOD
             Case "Length Units"
                 Return Pipe.LengthUnits
             Case "Hydraulic Diameter"
+                ' An annulus, a flow area or a duct has the 4A/P the pipe works out from its dimensions.
+                If (Geometry = PipeGeomEnum.pipeGeomAnnulus Or Geometry = PipeGeomEnum.pipeGeomNonCylinder Or Geometry = PipeGeomEnum.pipeGeomRectangular) And UnitsExist(Pipe.IDUnits) Then Return ToSTR(CSng(Pipe.IDFeet(diaChangeEnum.diaInput) * Convert_From_Feet(Pipe.IDUnits)))
                 Return CStr(Pipe.ID)
             Case "Hydraulic Diam. Units"
                 Return Pipe.IDUnits
@@ -388,8 +390,9 @@ Module INPUTMOD
             Case "Flow Area", "Flow Area Units", "Wetted Perim.", "Wetted Perim. Units"
                 If Geometry = PipeGeomEnum.pipeGeomNonCylinder Then Return NonCylinderText(Pipe, Heading)
                 If Not UnitsExist(Pipe.IDUnits) Then Return ""
-                If Heading = "Flow Area" Then Return ToSTR(CSng(Pipe.Area(diaChangeEnum.diaInput) * Convert_From_Feet(Pipe.IDUnits) ^ 2))
-                If Heading = "Wetted Perim." Then Return ToSTR(CSng(Pipe.Perimeter(diaChangeEnum.diaInput) * Convert_From_Feet(Pipe.IDUnits)))
+                ' One pipe's: Area and Perimeter are of all the parallel pipes.
+                If Heading = "Flow Area" Then Return ToSTR(CSng(Pipe.Area(diaChangeEnum.diaInput) / Pipe.NumParallelPipes * Convert_From_Feet(Pipe.IDUnits) ^ 2))
+                If Heading = "Wetted Perim." Then Return ToSTR(CSng(Pipe.Perimeter(diaChangeEnum.diaInput) / Pipe.NumParallelPipes * Convert_From_Feet(Pipe.IDUnits)))
                 Return Pipe.IDUnits & If(Heading = "Flow Area Units", "2", "")
             Case "Special Condition"
                 Return If(Pipe.SpecialCondition = 1, "Closed", "None")

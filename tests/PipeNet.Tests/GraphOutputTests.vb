@@ -999,6 +999,42 @@ Public Class GraphOutputTests
         Assert.Equal({"Isothermal", "80", "deg. F"}, Cells(Grid, 2, "Thermal Boundary", "Ambient Temp.", "Ambient Temp. Units"))
     End Sub
 
+    ' BuildModelDataLine, P1 a flow area of 4 inches2 with a wetted perimeter of 8 inches in its
+    ' window (its hydraulic diameter box left blank, as the window shows it when opened again), P2
+    ' 2 parallel pipes; Flow Area and Wetted Perimiter ticked. Each cell is one pipe's. Hand: P1
+    ' 4A/P = 2 inches = 0.16667 feet; P2 pi/4 x 0.08^2 = 0.0050265 feet2, pi x 0.08 = 0.25133 feet.
+    <Fact>
+    Public Sub ModelDataShowsAFlowAreasHydraulicDiameterAndOneParallelPipesArea()
+        BuildModelDataLine()
+        Dialogs.Answer(Of PipeForm)(Sub(f)
+                                        f.CMB_Geometry.SelectedIndex = f.CMB_Geometry.AFTListGetIndex(PipeGeomEnum.pipeGeomNonCylinder)
+                                        Change_ComboBox_ListIndex(f.CMB_NonCylinder1Units, "inches2", False, False, False)
+                                        Change_ComboBox_ListIndex(f.CMB_NonCylinder2Units, "inches", False, False, False)
+                                        f.TXT_NonCylinder1.Text = "4"
+                                        f.TXT_NonCylinder2.Text = "8"
+                                        f.BTN_OK.PerformClick()
+                                    End Sub)
+        FORMWorkspace.WorkspacePipeIndex = 1
+        OpenSpecWindow()
+        Dialogs.Answer(Of PipeForm)(Sub(f)
+                                        f.TXT_ParallelPipes.Text = "2"
+                                        f.BTN_OK.PerformClick()
+                                    End Sub)
+        FORMWorkspace.WorkspacePipeIndex = 2
+        OpenSpecWindow()
+        Dialogs.Answer(Of InputPreferenceForm)(Sub(frm)
+                                                   Tick(frm.LST_PipeInputs, "Flow Area", "Wetted Perimiter")
+                                                   frm.BTN_OK.PerformClick()
+                                               End Sub)
+        FORMMDI.MNU_ViewModelData()
+        FORMMDI.SetActiveForm(FORMInput)
+        Dim Grid As RENVEVIAGrid = FORMInput.GRD_PipeInput
+        Assert.Equal({"feet", "4", "inches2", "8", "inches"}, Cells(Grid, 1, "Hydraulic Diam. Units", "Flow Area", "Flow Area Units", "Wetted Perim.", "Wetted Perim. Units"))
+        Assert.Equal(0.16667, CDbl(Cells(Grid, 1, "Hydraulic Diameter")(0)), 5)
+        Assert.Equal(0.0050265, CDbl(Cells(Grid, 2, "Flow Area")(0)), 7)
+        Assert.Equal(0.25133, CDbl(Cells(Grid, 2, "Wetted Perim.")(0)), 5)
+    End Sub
+
     ' The Model Data window open, then the Model Data Control with P2, P3 and J1, J4 chosen on its
     ' Show Selected page: its OK leaves the window showing those alone, on one Assigned Pressure
     ' page.
