@@ -28,8 +28,9 @@ Partial Public Class Workspace_Layers_UC
             node.Nodes.Clear()
         Next
 
-        ' Rows are added in LayerSort order, so tree order follows the stored sort.
-        Dim layerrows() As Data.DataRow = WorkspaceLayersDS.Layer.Select("", "layersort asc")
+        ' Each added node goes to the top of its category, so rows are added in descending
+        ' LayerSort order for the tree to read in the stored sort (0 at the top).
+        Dim layerrows() As Data.DataRow = WorkspaceLayersDS.Layer.Select("", "layersort desc")
         For index = 0 To layerrows.Length - 1
             Dim layerrow As Workspace_Layers_DS.LayerRow = layerrows(index)
             ' Layer ID 1 is the all objects layer. Its name, Standard category and editable flag

@@ -119,27 +119,30 @@ Public Class WorkspaceDisplayTests
         Assert.Equal(7.0!, PipeObj(2).GoPipe.Pen.Width)
     End Sub
 
-    ' The base layer's New Pipe Thickness 7, OK, and a layer "Mains" made on the layers tab; File,
-    ' Save As, File, New, and the model reopened from the File menu: the layers tab holds Mains and
-    ' the base layer again, with the thickness 7 (the model came back with the base layer alone, 3).
+    ' The base layer's New Pipe Thickness 7, OK, and layers "Supply" then "Vents" made on the
+    ' layers tab (listed Vents, Supply); File, Save As, File, New, and the model reopened from the
+    ' File menu: the layers tab lists Vents, Supply and the base layer again, with the thickness 7
+    ' (the model came back with the base layer alone, 3; then with Supply above Vents).
     <Fact>
     Public Sub ReopenedModelKeepsItsLayers()
         BuildTwoPressureModel()
         Dim Setup As Workspace_Layers_Setup_Form = BaseLayerOptions()
         Setup.UC_PipeJunctions.tbr_PipeThicknessDefault.Value = 7
         Setup.BTN_OK.PerformClick()
-        Dialogs.Answer(Of General_Textbox_Form)(Sub(f)
-                                                    f.TXT_Name.Text = "Mains"
-                                                    f.BTN_OK.PerformClick()
-                                                End Sub)
-        FORMMDI.WorkspaceLayers.bbNewStandard.PerformClick()
+        For Each Name As String In {"Supply", "Vents"}
+            Dialogs.Answer(Of General_Textbox_Form)(Sub(f)
+                                                        f.TXT_Name.Text = Name
+                                                        f.BTN_OK.PerformClick()
+                                                    End Sub)
+            FORMMDI.WorkspaceLayers.bbNewStandard.PerformClick()
+        Next
+        Dim Listed As Func(Of IEnumerable(Of Object)) = Function() FORMMDI.WorkspaceLayers.TreeList_Layer.Nodes(1).Nodes.Cast(Of DevExpress.XtraTreeList.Nodes.TreeListNode)().Select(Function(n) n.GetValue(FORMMDI.WorkspaceLayers.cl_Layer))
+        Assert.Equal({"Vents", "Supply", "[All Objects Layer]"}, Listed())
         Dialogs.AnswerFile(TempFile("Layers.aro"))
         FORMMDI.MNU_FileSaveAs()
         FORMMDI.MNU_FileNew()
         FORMMDI.MNU_FilePrevious(1)
-        With FORMMDI.WorkspaceLayers
-            Assert.Equal({"Mains", "[All Objects Layer]"}, .TreeList_Layer.Nodes(1).Nodes.Cast(Of DevExpress.XtraTreeList.Nodes.TreeListNode)().Select(Function(n) n.GetValue(.cl_Layer)))
-        End With
+        Assert.Equal({"Vents", "Supply", "[All Objects Layer]"}, Listed())
         Assert.Equal(7, WorkspaceLayersDS.LayerSettingPipesJunctions.FindByLayerID(1).PipeThickness)
     End Sub
 
