@@ -119,17 +119,17 @@ Partial Module SolveMod
     '''   f L/D + K = F(M1) - F(M2),  F(M) = (1 - M^2)/(k M^2) + (k + 1)/(2k) ln((k + 1) M^2 / (2 + (k - 1) M^2)),
     ''' and the weight of the gas at the mean of its ends' densities. The marches (MarchSlopes) from
     ''' the inlet's Mach number (InletMach): in steps of the length segments (LengthSegments per
-    ''' pipe, or steps of that length in LengthSegmentUnits), the Mach number methods in steps of the
-    ''' Mach number increment (MachSize) where it rises, each within the other's limit as the method
-    ''' names; the friction factor at each point's Reynolds number (PipeFf), each step's heat
-    ''' transfer at its start (PipeHeat). An isothermal pipe (heat transfer model 1) is marched in
-    ''' isothermal flow at its ambient temperature. WithLayers also gives the temperatures of the
-    ''' resistance grid.
+    ''' pipe, or steps of that length in LengthSegmentUnits; the Length March's halved within them
+    ''' to its accuracy), the Mach number methods in steps of the Mach number increment (MachSize)
+    ''' where it rises, each within the other's limit as the method names; the friction factor at
+    ''' each point's Reynolds number (PipeFf), each step's heat transfer at its start (PipeHeat). An
+    ''' isothermal pipe (heat transfer model 1) is marched in isothermal flow at its ambient
+    ''' temperature. WithLayers also gives the temperatures of the resistance grid.
     ''' </summary>
     Private Function PipeState(ByVal p As Integer, ByVal Mdot As Double, ByVal P0In As Double, ByVal T0In As Double, ByVal Reverse As Boolean, ByRef S As PipeStateInfo, Optional ByVal WithLayers As Boolean = False) As Boolean
         Dim C As MarchStepInfo
         Dim D, A, L, K, X, XLim, SegLen, MSize, M2, M2Lim, M2To, T0, Pst, H, N0, NT, Den, Psi, F1, Lo, Hi As Double
-        Dim X1, M21, T01 As Double
+        Dim X1, M21, T01, XA, M2A, T0A, HSub As Double
 
         S = New PipeStateInfo
         With PipeObj(p)
@@ -182,7 +182,7 @@ Partial Module SolveMod
                 SegLen = L / Math.Max(1, Math.Round(SolutionData.LengthSegments))
             End If
             If PipeMethod = 2 Then SegLen = L
-            X = 0 : XLim = 0
+            X = 0 : XLim = 0 : HSub = SegLen
             Do While X < L * (1 - 0.000000000001)
                 If PipeMethod = 4 Then XLim = X
                 If X >= XLim * (1 - 0.000000000001) Then XLim = Math.Min(XLim + SegLen, L)
@@ -208,8 +208,21 @@ Partial Module SolveMod
                         Hi = M2To - M21
                     End If
                 End If
+                If PipeMethod = 3 Then
+                    'the Length March's steps in a segment: each halved until it agrees with two of half
+                    'its length (to 1E-8 in M^2), which it takes; a step past 1E-9 of the pipe that
+                    'reaches no agreement meets the sonic point before the pipe's end: it chokes
+                    H = Math.Min(H, HSub)
+                    Do
+                        X = X1 : M2 = M21 : T0 = T01 : XA = X1 : M2A = M21 : T0A = T01
+                        If MarchStep(C, False, H, XA, M2A, T0A) AndAlso MarchStep(C, False, H / 2, X, M2, T0) AndAlso MarchStep(C, False, H / 2, X, M2, T0) AndAlso Math.Abs(M2 - M2A) <= 0.00000001 Then Exit Do
+                        If H < 0.000000001 * L Then Return False
+                        H = H / 2
+                    Loop
+                    HSub = 2 * H
+                    Continue Do
+                End If
                 If Hi = 0 AndAlso MarchStep(C, False, H, X, M2, T0) Then Continue Do
-                If PipeMethod = 3 Then Return False
                 'near the sonic point: the step in M^2 that ends at the length limit
                 If Hi = 0 Then Hi = M2Lim - M21
                 Lo = 0

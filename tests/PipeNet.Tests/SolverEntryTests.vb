@@ -699,4 +699,50 @@ Public Class SolverEntryTests
         Assert.True(JctResults(j).Choked)
     End Sub
 
+    ' Graph Results' compressor vs. system curve of compressor J2 (9 - 40 mdot^2 psid) between pipes
+    ' of 700 ft x 0.2 ft from J1 (14.7 psia, 80 deg. F) to J3 (20 psia), by the Length March with
+    ' its two segments, over 0.2 to 0.28 lbm/s in 9 points, each a run at that fixed flow. Hand,
+    ' adiabatic Fanno flow marched in M^2 (f by Colebrook at each point, Sutherland's viscosity),
+    ' pipe 2 from the compressor's isentropic outlet temperature: the rise needed is 18.5094 psid
+    ' at 0.25 and 22.4167 psid at 0.27 lbm/s; pipe 1 chokes at 0.278553 lbm/s, so 0.28 has no
+    ' solution and ends the curve at once.
+    <Fact>
+    Public Sub LengthMarchHoldsItsAccuracyUpToChoking()
+        Dim j As Integer = SolverTests.BuildJunctionModel(JunctionTypeEnum.PUMP, 1)
+        With JctObj(JctIndexFromTag(1))
+            .JPresKnown.Pressure = 14.7
+            .JPresKnown.Temperature = 80
+            .IsJctDefined(False, False)
+        End With
+        JctObj(JctIndexFromTag(3)).JPresKnown.Pressure = 20
+        For p As Integer = 1 To 2
+            PipeObj(p).ClearAllLengthSegments() : PipeObj(p).AddLengthSegment(700) : PipeObj(p).ID = 0.2 : PipeObj(p).IsPipeDefined(True)
+        Next
+        SetCurveInWindow(Of PumpForm)(j, Sub(f)
+                                             f.BTN_PumpConfig.PerformClick()
+                                             f.BTN_OK.PerformClick()
+                                         End Sub, {New String() {"0", "9"}, New String() {"0.2", "7.4"}, New String() {"0.4", "2.6"}}, {"Pressure", "psid"})
+        SolverTests.RunBy(Function(f) f.OPT_SolutionMethod_LengthMarch)
+        FORMMDI.SetActiveForm(FormGraphTabber)
+        FORMMDIControls.tabTop.SelectedTabPage = FORMMDIControls.tbGraphList
+
+        With FORMGraphData
+            .tab_Specs.SelectedTabPage = .tab_PvS
+            .lst_PvSSinglePumps.SelectedIndex = 0
+            .opt_PvSFlowRangeUser.Checked = True
+            .txt_PvSFlowStart.Text = "0.2"
+            .txt_PvSFlowEnd.Text = "0.28"
+            .cmb_PvSDataPoints.SelectedIndex = .cmb_PvSDataPoints.FindStringExact("9")
+            .btn_Apply.PerformClick()
+        End With
+
+        Dim Message As String = Assert.Single(Dialogs.Messages)
+        Assert.StartsWith("The solution did not converge in", Message)
+        Assert.DoesNotContain("50000 iterations", Message)
+        Dim Curve As DevExpress.XtraCharts.Series = FORMGraph.GRA_Data.Series.Cast(Of DevExpress.XtraCharts.Series)().Single(Function(s) s.LegendText = "SYSTEM")
+        Assert.Equal(0.27, Math.Round(Curve.Points.Last().NumericalArgument, 6))
+        Assert.InRange(Curve.Points(5).Values(0), 18.5094 * 0.995, 18.5094 * 1.005)
+        Assert.InRange(Curve.Points(7).Values(0), 22.4167 * 0.995, 22.4167 * 1.005)
+    End Sub
+
 End Class

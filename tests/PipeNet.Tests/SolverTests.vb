@@ -1087,8 +1087,7 @@ Public Class SolverTests
     ' pipe 2 from the compressor's isentropic outlet temperature: pipe 1 chokes at 0.47158 lbm/s,
     ' so the third point (0.6) has no solution and ends the curve (it iterated to the limit); the
     ' rise needed is 14.7 -> 13.18718 ... 20.23792 = 7.05074 psid at 0.2 and 8.21165 ... 23.86618
-    ' = 15.65453 psid at 0.4 lbm/s (the program's two-segment march: 15.6037). The run at the
-    ' operating point: 0.232168 lbm/s.
+    ' = 15.65453 psid at 0.4 lbm/s. The run at the operating point: 0.232168 lbm/s.
     <Fact>
     Public Sub SystemCurveEndsAtAFlowPastThePipesChokedFlow()
         Dim j As Integer = BuildJunctionModel(JunctionTypeEnum.PUMP, 1)
