@@ -1,12 +1,14 @@
 Partial Friend Class CPipe
 
     ' Pipe geometries (Geometry), as GlobalMod.PipeGeomEnum; an eccentric cylinder is not one of them.
+    ' gemNonCylinder's case takes two diameters (outer less the insulation, inner), the annulus's;
+    ' gemAnnulus's keeps the area, as the flow area's (area and perimeter) does in CalcPipeArea.
     Private Enum PipeGeometry
         gemRectDuct = PipeGeomEnum.pipeGeomRectangular
         gemCylinder = PipeGeomEnum.pipeGeomCylindrical
         gemEccCylinder = PipeGeomEnum.pipeGeomLast + 1
-        gemNonCylinder = PipeGeomEnum.pipeGeomNonCylinder
-        gemAnnulus = PipeGeomEnum.pipeGeomAnnulus
+        gemNonCylinder = PipeGeomEnum.pipeGeomAnnulus
+        gemAnnulus = PipeGeomEnum.pipeGeomNonCylinder
     End Enum
     ''' <summary>
     ''' The list is 1-based, so a return of 0 always means not found.
@@ -915,7 +917,7 @@ ErrHandler:
                     End If
                 End If
 
-            ' An annulus keeps the starting area unchanged.
+            ' A flow area (area and perimeter) keeps the starting area unchanged.
             Case PipeGeometry.gemAnnulus
                 'No user input for annulus internal insulation are available
 

@@ -814,6 +814,7 @@ ExitFunction:
                     If UnitsExist(.NonCylinderDimension2Units) Then
                         If Change_ComboBox_ListIndex(CMB_NonCylinder2Units, .NonCylinderDimension2Units, False, False, False) Then TXT_NonCylinder2.Text = ToSTR(.NonCylinderDimension2)
                     End If
+                    UpdateHydraulicDiameter()
                 End If
             End If
 

@@ -230,6 +230,7 @@ Partial Friend Class PipeForm
         If CurrentPipeIndex > 0 Then TXT_PipeNumber_Leave(TXT_PipeNumber, New System.EventArgs())
 
         If CloseFormFlag Then CheckParameterMagnitude(TXT_Length, "Pipe Length", 0.0#, 1, 0.0#, 2, FailFlag, False)
+        If CloseFormFlag Then UpdateHydraulicDiameter() ' From the geometry's boxes, as leaving them gives it
         If CloseFormFlag Then TXT_InnerDiameter_Leave(TXT_InnerDiameter, New System.EventArgs()) 'CALL ROUTINE TO PARSE HYDRAULIC DIAMETER
         If CloseFormFlag Then TXT_Friction_Leave(TXT_Friction, New System.EventArgs()) 'CALL ROUTINE TO PARSE FRICTION
         ' These checks run whatever happened above and all report into FailFlag.

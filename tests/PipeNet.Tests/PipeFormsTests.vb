@@ -307,6 +307,44 @@ Public Class PipeFormsTests
         Next
     End Sub
 
+    ' A flow area pipe, 4 inches2 and 8 inches wetted perimeter typed and OK'd (the boxes not left),
+    ' reopened and OK'd again: no message, the hydraulic diameter box shows 4A/P = 2 in. (0.16667 ft)
+    ' each time. Analysis, Run, J1 16 psia -> J2 14.7 psia, 1000 ft, air at 68 deg. F, isothermal
+    ' (hand, as SolverTests', with Dh = 0.16667 ft and A = 0.027778 ft2): mdot = 0.073512 lbm/s
+    ' (Re 36200, f 0.02248).
+    <Fact>
+    Public Sub FlowAreaPipeKeepsItsHydraulicDiameterAndRuns()
+        BuildTwoPressureModel(16)
+        Dim Shown As New List(Of String)
+        Dialogs.Answer(Of PipeForm)(
+            Sub(frm)
+                frm.CMB_Geometry.SelectedIndex = frm.CMB_Geometry.AFTListGetIndex(PipeGeomEnum.pipeGeomNonCylinder)
+                Change_ComboBox_ListIndex(frm.CMB_NonCylinder1Units, "inches2", False, False, False)
+                Change_ComboBox_ListIndex(frm.CMB_NonCylinder2Units, "inches", False, False, False)
+                frm.TXT_NonCylinder1.Text = "4"
+                frm.TXT_NonCylinder2.Text = "8"
+                frm.BTN_OK.PerformClick()
+                Shown.Add(frm.TXT_InnerDiameter.Text & " " & frm.CMB_InnerDiameterUnits.Text)
+            End Sub)
+        FORMWorkspace.WorkspacePipeIndex = 1
+        OpenSpecWindow()
+        Dialogs.Answer(Of PipeForm)(
+            Sub(frm)
+                Shown.Add(frm.TXT_InnerDiameter.Text & " " & frm.CMB_InnerDiameterUnits.Text)
+                frm.BTN_OK.PerformClick()
+            End Sub)
+        FORMWorkspace.WorkspacePipeIndex = 1
+        OpenSpecWindow()
+        Assert.Empty(Dialogs.Messages)
+        Assert.Equal({"0.16667 feet", "0.16667 feet"}, Shown)
+        Assert.Equal(0.16667!, PipeObj(1).ID)
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(PipeResults(1).Mdot, 0.073512 * 0.999, 0.073512 * 1.001)
+    End Sub
+
     ' System Properties lists the standard fluids of the shipped internal database, and the one
     ' picked and added becomes the project fluid with its database record (methane, molecular
     ' weight 16.043).
