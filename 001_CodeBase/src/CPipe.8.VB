@@ -342,7 +342,7 @@ Partial Friend Class CPipe
                     If IsUnitsInFamily(0, NonCylinderDimension1Units) And IsUnitsInFamily(0, NonCylinderDimension2Units) Then
                         DimensionReduced1 = NonCylinderDimension1 * Convert_To_Feet(NonCylinderDimension1Units)
                         DimensionReduced2 = NonCylinderDimension2 * Convert_To_Feet(NonCylinderDimension2Units)
-                        Dimension1Value = ReducedDuctDimensionForInternalInsulation(DimensionReduced1)
+                        Dimension1Value = DimensionReduced1 - 2.0! * InternalInsulationTotalThicknessFt()
                         Dimension2Value = DimensionReduced2
                         FlowAreaReduced = 0.785398175 * (Dimension1Value ^ 2 - Dimension2Value ^ 2)
                         PipeWettedPerimeterTotal = 3.1415927 * Dimension1Value + 3.1415927 * Dimension2Value

@@ -345,6 +345,37 @@ Public Class PipeFormsTests
         Assert.InRange(PipeResults(1).Mdot, 0.073512 * 0.999, 0.073512 * 1.001)
     End Sub
 
+    ' An annulus, outer pipe ID 4 in. and inner pipe OD 2 in., insulated inside with 0.1 in. (held
+    ' at 68 deg. F): the flow path left is A = pi/4 (3.8^2 - 2^2) = 0.056941 ft2, Dh = 1.8 in. Run as
+    ' above: mdot = 0.14003 lbm/s (Re 30270, f 0.02343; 0.17321 with no insulation).
+    <Fact>
+    Public Sub AnnulusInsulatedInsideRunsInItsNarrowedPath()
+        BuildTwoPressureModel(16)
+        Dialogs.Answer(Of PipeForm)(
+            Sub(frm)
+                frm.CMB_Geometry.SelectedIndex = frm.CMB_Geometry.AFTListGetIndex(PipeGeomEnum.pipeGeomAnnulus)
+                Change_ComboBox_ListIndex(frm.CMB_NonCylinder1Units, "inches", False, False, False)
+                Change_ComboBox_ListIndex(frm.CMB_NonCylinder2Units, "inches", False, False, False)
+                frm.TXT_NonCylinder1.Text = "4"
+                frm.TXT_NonCylinder2.Text = "2"
+                frm.CMB_HeatTransferModel.SelectedIndex = frm.CMB_HeatTransferModel.AFTListGetIndex(1)
+                frm.TXT_TAmb.Text = "68"
+                Change_ComboBox_ListIndex(frm.CMB_TAmbUnits, "deg. F", False, False, False)
+                frm.CMB_InsulationType.SelectedIndex = 2
+                frm.TXT_InsulationThickness.Text = "0.1"
+                Change_ComboBox_ListIndex(frm.CMB_InsulationThicknessUnits, "inches", False, False, False)
+                frm.BTN_OK.PerformClick()
+            End Sub)
+        FORMWorkspace.WorkspacePipeIndex = 1
+        OpenSpecWindow()
+        Assert.Empty(Dialogs.Messages)
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(PipeResults(1).Mdot, 0.14003 * 0.999, 0.14003 * 1.001)
+    End Sub
+
     ' System Properties lists the standard fluids of the shipped internal database, and the one
     ' picked and added becomes the project fluid with its database record (methane, molecular
     ' weight 16.043).
