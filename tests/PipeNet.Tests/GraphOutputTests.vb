@@ -1000,8 +1000,7 @@ Public Class GraphOutputTests
     End Sub
 
     ' BuildModelDataLine, P1 a flow area of 4 inches2 with a wetted perimeter of 8 inches in its
-    ' window (its hydraulic diameter box left blank, as the window shows it when opened again), P2
-    ' 2 parallel pipes; Flow Area and Wetted Perimiter ticked. Each cell is one pipe's. Hand: P1
+    ' window, P2 2 parallel pipes; Flow Area and Wetted Perimiter ticked. Each cell is one pipe's. Hand: P1
     ' 4A/P = 2 inches = 0.16667 feet; P2 pi/4 x 0.08^2 = 0.0050265 feet2, pi x 0.08 = 0.25133 feet.
     <Fact>
     Public Sub ModelDataShowsAFlowAreasHydraulicDiameterAndOneParallelPipesArea()
