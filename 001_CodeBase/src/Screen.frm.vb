@@ -282,7 +282,7 @@ ErrHandler:
         End If
 
         If OPT_ScreenType_Standard.Checked = True Then
-			Call EnableControlsInContainer(Me, FRM_ScreenDimensions, True, True, True)
+			Call EnableControlsInContainer(Me, FRM_ScreenDimensions, True, Not LoadFlag, True)
 		Else
 			Call EnableControlsInContainer(Me, FRM_ScreenDimensions, False, False, True)
 		End If
@@ -363,7 +363,7 @@ ErrHandler:
 	Private Sub OPT_ScreenType_Standard_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles OPT_ScreenType_Standard.CheckedChanged
 		If EXE_Mode = True Then On Error Resume Next
         If LoadFlag = False Then Call ChkCustomVal(CMB_CustomList)
-        Call EnableControlsInContainer(Me, FRM_ScreenDimensions, True, True, True)
+        Call EnableControlsInContainer(Me, FRM_ScreenDimensions, True, Not LoadFlag, True)
 		' Standard screens allow only a constant K, so the resistance curve option is disabled.
 		OPT_Loss_ResistanceCurve.Enabled = False
 		TXT_Loss.Visible = True
@@ -376,7 +376,7 @@ ErrHandler:
 			Call EnableTextBox(TXT_R_D, False, True, True)
 			LBL_R_D.Enabled = False
 		End If
-		TXT_Loss.Text = ""
+		If Not LoadFlag Then TXT_Loss.Text = ""
 		CMB_StandardTypeScreens.Enabled = True
 		Call Load_ScreenTypes()
 		' Setting Checked raises OPT_Loss_ConstantK_CheckedChanged if it was not already checked,

@@ -581,4 +581,41 @@ Public Class JunctionFormsTests
         End With
     End Sub
 
+    ' A perforated plate screen between the 50 ft x 0.1 ft pipes of SolverTests' model (pipe area
+    ' 1.130973 in2), reopened and OK'd unchanged before each run, keeps its area, base area and K.
+    ' Hand K = ((1 - f) + 0.707 (1 - f)^0.375)^2 / f^2 (x (base / pipe area)^2 on a user base area):
+    ' 0.6 in2 on the upstream pipe area, f 0.530516, K 3.56680; 0.8 in2 on a user base area of 1 in2,
+    ' f 0.707355, K 1.090311 x 0.781800 = 0.852405. Pipes and screen solved together (isothermal):
+    ' dP 0.851755 psid at 0.112050 lbm/s, and 0.300293 psid at 0.119431 lbm/s (reopened, the boxes
+    ' were empty and OK stored area 0: no loss, 0.12328 lbm/s).
+    <Fact>
+    Public Sub ScreenWindowReopenedKeepsItsAreaAndK()
+        Dim J As Integer = SolverTests.BuildJunctionModel(JunctionTypeEnum.SCREEN_LOSS, 1)
+        Dim Shown As String = Nothing
+        For Each Case1 As String() In {New String() {"0.6", "", "3.5668", "0.851755", "0.112050"}, New String() {"0.8", "1", "0.852405", "0.300293", "0.119431"}}
+            SolverTests.SetInWindow(Of ScreenForm)(J, Sub(f)
+                                                          Change_ComboBox_ListIndex(f.CMB_FlowAreaUnits, "inches2", False, False, False)
+                                                          f.TXT_FlowArea.Text = Case1(0)
+                                                          GetType(Control).GetMethod("OnLeave", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.TXT_FlowArea, {EventArgs.Empty})
+                                                          If Case1(1) <> "" Then
+                                                              f.CMB_BaseAreaType.SelectedIndex = f.CMB_BaseAreaType.FindStringExact("User Specified Area")
+                                                              f.TXT_UserBaseArea.Text = Case1(1)
+                                                              GetType(Control).GetMethod("OnLeave", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.TXT_UserBaseArea, {EventArgs.Empty})
+                                                              ' OK asks to clear the first run's results.
+                                                              Dialogs.Answer(Of GeneralOptionsForm)(Sub(g) g.BTN_OK.PerformClick())
+                                                          End If
+                                                          f.BTN_OK.PerformClick()
+                                                      End Sub)
+            SolverTests.SetInWindow(Of ScreenForm)(J, Sub(f)
+                                                          Shown = String.Join(" ", f.TXT_FlowArea.Text, f.CMB_FlowAreaUnits.Text, f.TXT_UserBaseArea.Text, f.TXT_Loss.Text)
+                                                          f.BTN_OK.PerformClick()
+                                                      End Sub)
+            Assert.Equal(String.Join(" ", Case1(0), "inches2", Case1(1), Case1(2)), Shown)
+            FORMMDI.MNU_AnalysisRun()
+            Assert.True(SolverConverged, SolverMessage)
+            Assert.Equal(CDbl(Case1(3)), JctResults(J).PStagIn - JctResults(J).PStagOut, 4)
+            Assert.Equal(CDbl(Case1(4)), PipeResults(1).Mdot, 5)
+        Next
+    End Sub
+
 End Class
