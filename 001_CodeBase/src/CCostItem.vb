@@ -541,6 +541,8 @@ Friend Class CCostItem
 
         'For now avoid ever having a negative cost or cost multiplier factor with any object
         CostVal = CostVal * ScaleMult * TotalPresentWorthFactor * ObjMatlMult * UserCostMult
+        ' A cost in another monetary unit of its database (IndependentUnits) is taken in U.S. Dollars.
+        If UnitsExist(IndependentUnits) Then CostVal = CostVal * Convert_To_USDollars(IndependentUnits)
         If CostVal > 0 Then
             CalcCostItemValue = CostVal
         Else

@@ -1,7 +1,7 @@
 ''' <summary>
 ''' Creates or edits a custom unit of a unit family (Options, unit items). A custom unit has a
-''' name, a description, the unit system it belongs to, and its conversion from the family's base
-''' unit: value in this unit = value in the base unit * ConvertMultiply + ConvertAdd. UnitIndex 0
+''' name, a description, the unit system it belongs to, and its conversion to the family's base
+''' unit: value in the base unit = value in this unit * ConvertMultiply + ConvertAdd. UnitIndex 0
 ''' makes a new unit; otherwise the custom unit at that index is edited. OK stores the unit in
 ''' UnitFamily(FamilyType), Cancel leaves the family as it was.
 ''' </summary>
@@ -81,7 +81,7 @@ Friend Class CustomUnitForm
             MsgBox("The multiplier of the conversion cannot be zero.", MsgBoxStyle.Exclamation, AFTAppName)
             Exit Sub
         End If
-        If UnitsExist(NewName) AndAlso (UnitIndex = 0 OrElse UnitFamily(FamilyType).UnitType(UnitIndex).Name <> NewName) Then
+        If UnitFamily(FamilyType).GetCustomIndex(NewName) > 0 AndAlso (UnitIndex = 0 OrElse UnitFamily(FamilyType).UnitType(UnitIndex).Name <> NewName) Then
             MsgBox("A unit named '" & NewName & "' already exists.", MsgBoxStyle.Exclamation, AFTAppName)
             Exit Sub
         End If
@@ -89,7 +89,7 @@ Friend Class CustomUnitForm
         With UnitFamily(FamilyType)
             ' An edited unit is replaced by its new definition.
             If UnitIndex > 0 Then .DeleteUnitType(.UnitType(UnitIndex).Name)
-            .AddUnitType(NewName, CMB_UnitSystem.SelectedIndex, 2, Trim(TXT_Description.Text), UNITS.eSource.vbRENVEVIASourceCustom)
+            .AddUnitType(NewName, CMB_UnitSystem.SelectedIndex, UF_ENABLED, Trim(TXT_Description.Text), UNITS.eSource.vbRENVEVIASourceCustom)
             With .UnitType(.NewUnitTypeIndex)
                 .ConvertMultiply = Multiply
                 .ConvertAdd = CSingle(TXT_Add.Text, False, False)

@@ -529,4 +529,89 @@ Public Class AnalysisSetupTests
         Assert.Single(Dialogs.Messages)
     End Sub
 
+    ' Tools, Options, Show/Hide Unit Items, Monetary Units, Custom Units: New "Euro" x 1.25 is added
+    ' and listed, a second New "Euro" is refused, Edit makes it x 1.1 (to U.S. Dollars, as the
+    ' monetary conversion takes it). J1's cost typed in the Cost Database window with Euro picked in
+    ' its monetary list, 450 Euro an item, reaches the cost report as 450 x 1.1 = 495 U.S. Dollars
+    ' (every name was refused as existing, and the list kept U.S. Dollars only).
+    <Fact>
+    Public Sub CustomMonetaryUnitIsMadeEditedAndPricesACost()
+        BuildTwoPressureModel()
+        Dim Listed As String = Nothing, EditShown As String = Nothing, MoneyList As String = Nothing
+        Dim MenuClick As Action(Of OptionsUnitItems, ToolStripItem) = Sub(U, Item) GetType(ToolStrip).GetMethod("OnItemClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(U.mCustomUnit, {New ToolStripItemClickedEventArgs(Item)})
+        Dialogs.Answer(Of UserOptionsForm)(
+            Sub(f)
+                f.TVW_Options.SelectedNode = f.TVW_Options.Nodes.Find("UnitsItemsKey", True)(0)
+                Dim U As OptionsUnitItems = f.PNL_UserOptionControlFrame.Controls.OfType(Of OptionsUnitItems)().First()
+                U.LST_UnitFamily.SelectedIndex = U.LST_UnitFamily.AFTListGetIndex(MONETARY_UNITS)
+                For Each Multiply As String In {"1.25", "2"}
+                    Dialogs.Answer(Of CustomUnitForm)(Sub(c)
+                                                          c.TXT_Name.Text = "Euro"
+                                                          c.TXT_Multiply.Text = Multiply
+                                                          c.BTN_OK.PerformClick()
+                                                          If c.Visible Then c.BTN_Cancel.PerformClick()
+                                                      End Sub)
+                    U.BTN_CustomUnits.PerformClick()
+                    MenuClick(U, U.mCustomUnitNew)
+                Next
+                Listed = String.Join(";", U.LST_UnitsUsed.Items.Cast(Of Object).Select(Function(o) U.LST_UnitsUsed.GetItemText(o)))
+                U.LST_UnitsUsed.SelectedIndex = U.LST_UnitsUsed.AFTListGetIndex("Euro")
+                Dialogs.Answer(Of CustomUnitForm)(Sub(c)
+                                                      EditShown = c.TXT_Name.Text & " " & c.TXT_Multiply.Text
+                                                      c.TXT_Multiply.Text = "1.1"
+                                                      c.BTN_OK.PerformClick()
+                                                  End Sub)
+                MenuClick(U, U.mCustomUnitEdit)
+                f.BTN_OK.PerformClick()
+            End Sub)
+        WorkspaceScenarioTests.ClickCommand(FORMMenus.tb_Tools_Options)
+        Assert.Equal("Euro;U.S. Dollars (*)", Listed)
+        Assert.Equal("A unit named 'Euro' already exists.", Assert.Single(Dialogs.Messages))
+        Assert.Equal("Euro 1.25", EditShown)
+        Dialogs.Messages.Clear()
+
+        Dim J As Integer = JctIndexFromTag(1)
+        SelectObjectGraphics(J)
+        Dialogs.Answer(Of DataAddForm)(Sub(f)
+                                           f.TXT_Name.Text = "Supply"
+                                           f.BTN_OK.PerformClick()
+                                       End Sub)
+        FORMMDI.MNU_DatabaseAdd()
+        Dialogs.Answer(Of CostDatabaseForm)(
+            Sub(frm)
+                frm.BTN_New.PerformClick()
+                MoneyList = String.Join(";", frm.CMB_MonetaryUnit.Items.Cast(Of Object).Select(Function(o) frm.CMB_MonetaryUnit.GetItemText(o)))
+                frm.CMB_MonetaryUnit.SelectedIndex = frm.CMB_MonetaryUnit.FindStringExact("Euro")
+                frm.TAB_Specs.SelectedTab = frm.TAB_Junctions
+                frm.TVW_Junctions.SelectedNode = frm.TVW_Junctions.Nodes.Find("C1", True)(0)
+                frm.BTN_NewJctCost.PerformClick()
+                frm.GRD_JctCosts.StartEditing(7, 1)
+                frm.GRD_JctCosts.EditText = "450"
+                GetType(C1.Win.C1FlexGrid.C1FlexGridBase).GetMethod("FinishEdit", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm.GRD_JctCosts, {True})
+                frm.TXT_Description.Text = "Euro Costs"
+                frm.BTN_Save.PerformClick()
+                frm.BTN_Close.PerformClick()
+            End Sub)
+        Dialogs.Answer(Of DatabaseSelectionForm)(Sub(frm)
+                                                     frm.LST_Databases.SelectedIndex = frm.LST_Databases.FindStringExact(COMPDATA.DatabaseObj(2).Description)
+                                                     frm.BTN_Select.PerformClick()
+                                                 End Sub)
+        Dialogs.AnswerFile(TempFile("Euro Costs.cst"))
+        Dialogs.AnswerMessage(DialogResult.Yes)
+        FORMMDI.MNU_DatabaseCostDatabaseCreate()
+        Dialogs.Messages.Clear()
+        FORMMDI.MNU_Analysis_CostCalc(optlevelEnum.optlevelCostReportOnly)
+        Dialogs.Answer(Of OptimizationControlForm)(Sub(frm)
+                                                       frm.OPT_Optimize_CalculateCosts.Checked = True
+                                                       frm.LST_Objectives.SetItemChecked(0, True) ' Material
+                                                       frm.BTN_OK.PerformClick()
+                                                   End Sub)
+        FORMMDI.MNU_AnalysisOptimization()
+        JctObj(J).JPresKnown.OptimizeFlag = optlevelEnum.optlevelCostReportOnly
+        FORMMDI.MNU_AnalysisRun()
+        Assert.Empty(Dialogs.Messages)
+        Assert.Equal("Euro;U.S. Dollars", MoneyList)
+        Assert.Equal("Total of All Model Costs = 495  U.S. Dollars", FORMOutput.LST_GeneralOutput.Items.Cast(Of Object).Last().ToString())
+    End Sub
+
 End Class
