@@ -215,6 +215,8 @@ Partial Friend Class CScenario
         Erase mvarCostPipeArchiveData
         Erase mvarGSCVariableArchiveData
         Erase mvarGSCGoalArchiveData
+        PipeResultsArchive = Nothing
+        JctResultsArchive = Nothing
 
     End Sub
 
@@ -258,6 +260,8 @@ Partial Friend Class CScenario
             If Not .mvarCostPipeArchiveData Is Nothing Then mvarCostPipeArchiveData = .mvarCostPipeArchiveData.Clone
             If Not .mvarGSCVariableArchiveData Is Nothing Then mvarGSCVariableArchiveData = .mvarGSCVariableArchiveData.Clone
             If Not .mvarGSCGoalArchiveData Is Nothing Then mvarGSCGoalArchiveData = .mvarGSCGoalArchiveData.Clone
+            PipeResultsArchive = .PipeResultsArchive
+            JctResultsArchive = .JctResultsArchive
         End With
 
     End Sub
@@ -580,6 +584,10 @@ Partial Friend Class CScenario
         For k = 1 To System.Math.Min(mvarNumArchiveJcts, MaxJctIndex)
             JctObj(k).UnarchiveOutput(mvarJctArchiveData(k, SetNumber))
         Next k
+        If PipeResultsArchive IsNot Nothing Then
+            SolveMod.PipeResults = CType(PipeResultsArchive.Clone, SolveMod.PipeResultInfo())
+            SolveMod.JctResults = CType(JctResultsArchive.Clone, SolveMod.JctResultInfo())
+        End If
         For k = 1 To System.Math.Min(mvarNumArchivePipes, MaxPipeIndex)
             PipeObj(k).UnarchiveOutput(mvarPipeArchiveData(k, SetNumber))
         Next k

@@ -33,6 +33,13 @@ Partial Friend Class CScenario
     Private mvarJctArchiveData(,) As String
     Private mvarNumArchivePipes As Integer
     Private mvarPipeArchiveData(,) As String
+    ''' <summary>
+    ''' The solver's pipe and junction results of this scenario's last run (ArchiveData), which the
+    ''' output tables read when this scenario is shown beside the current one (OpenMSOutputFiles)
+    ''' and which come back when it is made current again (UnarchiveData); Nothing without a run.
+    ''' </summary>
+    Friend PipeResultsArchive() As SolveMod.PipeResultInfo
+    Friend JctResultsArchive() As SolveMod.JctResultInfo
     Private mvarGeneralDataArchive() As String
     Private mvarSpecialValveChange() As String
     Private mvarGenOptDataArchive() As String
@@ -387,6 +394,8 @@ Partial Friend Class CScenario
         For k = 1 To CodeBase.GlobalMod.MaxPipeIndex
             mvarPipeArchiveData(k, mvarNumArchiveSets) = CodeBase.GlobalMod.PipeObj(k).ArchiveOutput
         Next k
+        PipeResultsArchive = CType(CodeBase.SolveMod.PipeResults.Clone, SolveMod.PipeResultInfo())
+        JctResultsArchive = CType(CodeBase.SolveMod.JctResults.Clone, SolveMod.JctResultInfo())
         ' This count is set to 0 here on every archive.
         mvarNumArchiveOptJcts = 0
         If CodeBase.GlobalMod.IsAutomatedSizingUsedAny Then

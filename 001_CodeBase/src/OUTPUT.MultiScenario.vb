@@ -4,20 +4,175 @@ Option Explicit On
 Partial Module OUTPUT
 
     ' OutputData.MultiScenDisplay: which scenarios the output window shows. All0_View0 shows the
-    ' current scenario's results only, which is the only view this version's solver writes.
+    ' current scenario's results only; 1 (Selected Scenarios) shows, for each object, a row for
+    ' each scenario chosen in the output control's Multi-Scenario tab that has results.
     Public Enum MutliScenEnum
         All0_View0 = 0
     End Enum
 
-    ' Opens the result files of the other scenarios shown beside the current one. This version
-    ' keeps only the current scenario's results, in memory (SolveMod), so there is no file to
-    ' open: the readers fall back to those results.
+    ' The current scenario's results while another scenario's are read (UseMSOutputScenario).
+    Private MSLivePipeResults() As SolveMod.PipeResultInfo
+    Private MSLiveJctResults() As SolveMod.JctResultInfo
+
+    ''' <summary>
+    ''' Opens the results of the scenarios shown beside the current one: each scenario of the
+    ''' output order (ScenarioMgr.MSOutputScenarioIndex) is marked with its error, no output when
+    ''' no run kept its results (CScenario.PipeResultsArchive, set by each run's archive).
+    ''' </summary>
     Public Sub OpenMSOutputFiles()
+        Dim o As Integer
+        With ScenarioMgr
+            For o = 1 To .NumMSOutputScenarios
+                If MSOutputScenarioResults(o) Is Nothing Then
+                    .MSOutputScenarioError(o) = MultiScenErrorEnum.multiscenerrorNoOutputFile
+                Else
+                    .MSOutputScenarioError(o) = MultiScenErrorEnum.multiscenerrorNone
+                End If
+            Next o
+        End With
     End Sub
 
-    ' Closes what OpenMSOutputFiles opened: nothing in this version.
+    ''' <summary>Closes what OpenMSOutputFiles opened: the current scenario's results are read again.</summary>
     Public Sub CloseMSOutputFiles()
+        Call UseMSOutputScenario(0)
     End Sub
+
+    ''' <summary>The scenario at output order OrderIndex, Nothing when it has no results kept.</summary>
+    Private Function MSOutputScenarioResults(ByVal OrderIndex As Integer) As CScenario
+        Dim ScenIndex As Integer = ScenarioMgr.MSOutputScenarioIndex(OrderIndex)
+        If ScenIndex < 1 Or ScenIndex > ScenarioMgr.NumScenarios Then Return Nothing
+        Dim Scen As CScenario = ScenarioMgr.Scenario(ScenIndex)
+        If Scen.PipeResultsArchive Is Nothing OrElse Not Scen.IsThereOutputDataAvailable Then Return Nothing
+        Return Scen
+    End Function
+
+    ''' <summary>
+    ''' Makes the solver's result readers read the results of the scenario at output order
+    ''' OrderIndex; 0, or the current scenario's order, the current scenario's own results.
+    ''' </summary>
+    Public Sub UseMSOutputScenario(ByVal OrderIndex As Integer)
+        If MSLivePipeResults IsNot Nothing Then
+            SolveMod.PipeResults = MSLivePipeResults
+            SolveMod.JctResults = MSLiveJctResults
+            MSLivePipeResults = Nothing
+            MSLiveJctResults = Nothing
+        End If
+        If OrderIndex < 1 OrElse ScenarioMgr.MSOutputScenarioIndex(OrderIndex) = ScenarioMgr.CurrentNumber Then Exit Sub
+        Dim Scen As CScenario = MSOutputScenarioResults(OrderIndex)
+        If Scen Is Nothing Then Exit Sub
+        MSLivePipeResults = SolveMod.PipeResults
+        MSLiveJctResults = SolveMod.JctResults
+        SolveMod.PipeResults = Scen.PipeResultsArchive
+        SolveMod.JctResults = Scen.JctResultsArchive
+    End Sub
+
+    ''' <summary>
+    ''' The scenarios whose rows each object of the output tables gets, by output order (0 the
+    ''' current scenario when it is not in the order): the current one alone with Current Scenario;
+    ''' with Selected Scenarios those of the order that have results, the current one placed as
+    ''' Display Current Scenario says (first, in its place in the order, or both), first when it
+    ''' is not in the order. OpenMSOutputFiles has set the errors.
+    ''' </summary>
+    Public Function MSOutputRowScenarios() As Integer()
+        If OutputData.MultiScenDisplay <> 1 Then Return {0}
+        Dim Current As Integer = ScenarioMgr.GetMSOutputScenarioOrderNumber(ScenarioMgr.CurrentNumber)
+        Dim Orders As New List(Of Integer)
+        For o As Integer = 1 To ScenarioMgr.NumMSOutputScenarios
+            If o = Current Then
+                If ScenarioMgr.MSOutputDispCurrent <> CScenarioManager.outscenDispCurrentEnum.outscenDispCurrentFirst Then Orders.Add(o)
+            ElseIf ScenarioMgr.MSOutputScenarioError(o) = MultiScenErrorEnum.multiscenerrorNone Then
+                Orders.Add(o)
+            End If
+        Next o
+        If Current = 0 Or ScenarioMgr.MSOutputDispCurrent <> CScenarioManager.outscenDispCurrentEnum.outscenDispCurrentInOrder Then Orders.Insert(0, Current)
+        Return Orders.ToArray()
+    End Function
+
+    ''' <summary>The name of the scenario at output order OrderIndex (0 the current) in the output control's name format.</summary>
+    Public Function MSOutputRowName(ByVal OrderIndex As Integer) As String
+        Dim FullPath As Boolean = (ScenarioMgr.MSOutputNameFormat = CScenarioManager.outscenNameEnum.outscenNameFullPath)
+        If OrderIndex > 0 Then Return ScenarioMgr.MSOutputScenarioName(OrderIndex, FullPath)
+        Return If(FullPath, ScenarioMgr.ActiveScenario.FullPath, ScenarioMgr.ActiveScenario.Name)
+    End Function
+
+    ''' <summary>
+    ''' With Selected Scenarios, the rows Objs(1..NumObjs) of a table become a row for each
+    ''' scenario of MSOutputRowScenarios for each object, in that order; RowOrder gets each row's
+    ''' scenario (its output order, 0 the current). Otherwise the rows stay and RowOrder is 0.
+    ''' </summary>
+    Public Sub ExpandMSOutputRows(ByRef NumObjs As Integer, ByRef Objs() As Integer, ByRef RowOrder() As Integer)
+        Dim Orders() As Integer = MSOutputRowScenarios()
+        Dim NewObjs As New List(Of Integer) From {0}
+        Dim NewOrder As New List(Of Integer) From {0}
+        For i As Integer = 1 To NumObjs
+            For Each o As Integer In Orders
+                NewObjs.Add(Objs(i))
+                NewOrder.Add(o)
+            Next o
+        Next i
+        NumObjs = NewObjs.Count - 1
+        Objs = NewObjs.ToArray()
+        RowOrder = NewOrder.ToArray()
+    End Sub
+
+    ''' <summary>
+    ''' The values of the rows 1 to the end of RowOrder: for each scenario of RowOrder, Getter's
+    ''' values from that scenario's results, of which row r takes entry Index(r).
+    ''' </summary>
+    Public Function MSRowValues(ByVal RowOrder() As Integer, ByVal Index() As Integer, ByVal Getter As Func(Of Double())) As Double()
+        Dim Values(RowOrder.GetUpperBound(0)) As Double
+        Try
+            For Each o As Integer In RowOrder.Skip(1).Distinct()
+                Call UseMSOutputScenario(o)
+                Dim V() As Double = Getter()
+                For r As Integer = 1 To RowOrder.GetUpperBound(0)
+                    If RowOrder(r) = o Then Values(r) = V(Index(r))
+                Next r
+            Next o
+        Finally
+            Call UseMSOutputScenario(0)
+        End Try
+        Return Values
+    End Function
+
+    ''' <summary>
+    ''' Names row r of Grid (object number Number) after its scenario RowOrder(r) with Selected
+    ''' Scenarios, keeps the scenario in the row's first cell's data (the unit change reads it,
+    ''' a sort takes it along) and draws the row in the scenario's colour.
+    ''' </summary>
+    Public Sub SetMSOutputRow(ByVal Grid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic, ByVal r As Integer, ByVal Number As String, ByVal RowOrder() As Integer)
+        If OutputData.MultiScenDisplay <> 1 Then Exit Sub
+        Grid.set_TextMatrix(r, 0, Number & " " & MSOutputRowName(RowOrder(r)))
+        Grid.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpData, r, 0) = RowOrder(r)
+        If RowOrder(r) > 0 Then Grid.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpBackColor, r, 0, r, Grid.Cols - 1) = ScenarioMgr.MSOutputScenarioColor(RowOrder(r))
+    End Sub
+
+    ''' <summary>The scenario (output order, 0 the current) of row r of an output table, as SetMSOutputRow keeps it.</summary>
+    Public Function MSOutputRowOrder(ByVal Grid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic, ByVal r As Integer) As Integer
+        If OutputData.MultiScenDisplay <> 1 Then Return 0
+        Return CInteger(CStr(Grid.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpData, r, 0)), False)
+    End Function
+
+    ''' <summary>
+    ''' The lines of the general output that name each selected scenario left out of the tables
+    ''' and why (its MSOutputScenarioError), with Selected Scenarios.
+    ''' </summary>
+    Public Function MSOutputErrorLines() As List(Of String)
+        Dim Lines As New List(Of String)
+        If OutputData.MultiScenDisplay <> 1 Then Return Lines
+        For o As Integer = 1 To ScenarioMgr.NumMSOutputScenarios
+            Dim Why As String = ""
+            Select Case ScenarioMgr.MSOutputScenarioError(o)
+                Case MultiScenErrorEnum.multiscenerrorNoOutputFile : Why = "it has no output (run it to create its output)"
+                Case MultiScenErrorEnum.multiscenerrorXTSSteps : Why = "its number of time steps differs"
+                Case MultiScenErrorEnum.multiscenerrorXTSFrequency : Why = "its output frequency differs"
+                Case MultiScenErrorEnum.multiscenerrorXTSStartTime : Why = "its start time differs"
+                Case MultiScenErrorEnum.multiscenerrorXTSDeltaTime : Why = "its time step differs"
+            End Select
+            If Len(Why) > 0 Then Lines.Add("Scenario " & MSOutputRowName(o) & " is not shown: " & Why)
+        Next o
+        Return Lines
+    End Function
 
     ' Lays out the output window after its grids were rebuilt: the output toolbar spans the
     ' window, the panel box fills the window below its top strip and the panels of the tabs are

@@ -59,6 +59,8 @@ Partial Module SolveMod
         If FORMOutput Is Nothing Then Exit Sub
         If OutputData.IsThereOutput = 0 Then Exit Sub
         OutputTimeStep = ShowOutputTimeStep(TimeStep)
+        ' The results of the scenarios shown beside the current one, with Selected Scenarios.
+        Call OpenMSOutputFiles()
 
         Call SortOutputByTag()
         Call FillOutputTable(FORMOutput.GRD_PipeOutput, True)
@@ -75,6 +77,9 @@ Partial Module SolveMod
             .TAB_GeneralOutput.Visible = True : .TAB_PipeOutput.Visible = True : .TAB_JunctionOutput.Visible = True
             ' The general information: the blocks chosen in the output control.
             Call FillGeneralOutput(.LST_GeneralOutput)
+            For Each Line As String In MSOutputErrorLines()
+                .LST_GeneralOutput.Items.Add(Line)
+            Next Line
             ' The junction tables: every junction on the All Junctions page (tag 0), and the junctions of
             ' each type in the model on a page of their own, tagged with the type, as the unit change and
             ' the column drag find them; a type with no junction shown has no page.
@@ -146,11 +151,15 @@ Partial Module SolveMod
             Objs = ShownOutputObjs(JctOutputOrder, False).Where(Function(j) j = 0 OrElse JctType = 0 OrElse JctObj(j).JctType = JctType).ToArray()
         End If
         NumObjs = Objs.GetUpperBound(0)
+        ' With Selected Scenarios, a row for each scenario shown of each object (RowOrder).
+        Dim RowOrder() As Integer = Nothing
+        Call ExpandMSOutputRows(NumObjs, Objs, RowOrder)
         ' The display orders are 1-based: entry 0 holds no parameter.
         NumCols = If(IsPipe, OutputData.NumPipeParamsUsed, OutputData.NumJctParamsUsed)
         If Order Is Nothing Then NumCols = 0 Else NumCols = Math.Min(NumCols, Order.GetUpperBound(0))
 
         With Grid
+            .Rows = 1
             .Rows = NumObjs + 1
             .Cols = NumCols + 1
             .FixedRows = 1
@@ -164,6 +173,7 @@ Partial Module SolveMod
                     .set_TextMatrix(r, 0, ToSTR(JctObj(Idx).Number))
                 End If
                 .set_RowData(r, Idx)
+                Call SetMSOutputRow(Grid, r, .get_TextMatrix(r, 0), RowOrder)
             Next r
             For c = 1 To NumCols
                 ' The column of each parameter, by which a column's header finds its parameter.
@@ -189,18 +199,21 @@ Partial Module SolveMod
                     Next r
                     Continue For
                 End If
-                ReDim Values(0)
-                If IsPipe Then
-                    GetPipeOutputVars(Values, ParamID, Units, -1, False, True, OutputTimeStep, False, 3)
-                Else
-                    GetJctOutputVars(Values, ParamID, Units, -1, True, OutputTimeStep, False, 3)
-                End If
+                ' Each row's value from its scenario's results (row r's is Values(r)).
+                Values = MSRowValues(RowOrder, Objs, Function()
+                                                          Dim V() As Double = Nothing
+                                                          If IsPipe Then
+                                                              GetPipeOutputVars(V, ParamID, Units, -1, False, True, OutputTimeStep, False, 3)
+                                                          Else
+                                                              GetJctOutputVars(V, ParamID, Units, -1, True, OutputTimeStep, False, 3)
+                                                          End If
+                                                          Return V
+                                                      End Function)
                 ' In the output number format, on the column's smallest and largest magnitudes.
                 Dim Low, High As Double
-                If NumObjs > 0 Then Find_MaxMin_AbsoluteValues_In_Array(Objs.Select(Function(i) Values(i)).ToArray(), NumObjs, High, Low)
+                If NumObjs > 0 Then Find_MaxMin_AbsoluteValues_In_Array(Values, NumObjs, High, Low)
                 For r = 1 To NumObjs
-                    Idx = Objs(r)
-                    .set_TextMatrix(r, c, OutputNumberText(Values(Idx), Low, High))
+                    .set_TextMatrix(r, c, OutputNumberText(Values(r), Low, High))
                 Next r
             Next c
         End With

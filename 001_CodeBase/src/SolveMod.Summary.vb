@@ -32,6 +32,9 @@ Partial Module SolveMod
             Dim NumObjs As Integer
             Dim Objs() As Integer = Nothing
             Call GetMSRowIndexForSummary(Index, NumObjs, Objs)
+            ' With Selected Scenarios, a row for each scenario shown of each junction (RowOrder).
+            Dim RowOrder(NumObjs) As Integer
+            If Not IsTrans Then Call ExpandMSOutputRows(NumObjs, Objs, RowOrder)
             Call GetDisplayOrderForType(Kinds(Index - 1), NumCols, Order)
             If Order Is Nothing Then NumCols = 0 Else NumCols = Math.Min(NumCols, Order.GetUpperBound(0))
             If NumObjs = 0 Or NumCols = 0 Or (IsTrans And OutputTimeStep < 0) Then
@@ -44,6 +47,7 @@ Partial Module SolveMod
             If IsTrans Then Steps = Enumerable.Range(0, TransientControl.TotalTimeSteps \ TransientControl.Frequency + 1).Select(Function(n) n * TransientControl.Frequency).ToArray()
 
             With Grid
+                .Rows = 1
                 .Rows = NumObjs * Steps.Length + 1
                 .Cols = NumCols + Shift + 1
                 .FixedRows = 1
@@ -55,6 +59,7 @@ Partial Module SolveMod
                         Dim r As Integer = (i - 1) * Steps.Length + 1 + s
                         .set_TextMatrix(r, 0, If(IsTrans, FORMOutput.CurrentTimeText(Steps(s)), ToSTR(JctObj(Objs(i)).Number)))
                         .set_RowData(r, Objs(i))
+                        If Not IsTrans Then Call SetMSOutputRow(Grid, r, .get_TextMatrix(r, 0), RowOrder)
                     Next s
                 Next i
                 For c As Integer = 1 To NumCols
@@ -67,7 +72,12 @@ Partial Module SolveMod
                         ' In the output number format, on the column's smallest and largest magnitudes.
                         Dim Low, High As Double
                         If Not Param.TextOnlyOutput Then
-                            Call GetSummaryOutputVars(Index, NumObjs, Objs, Values, ParamID, Units, Steps(s))
+                            Dim TimeStep As Integer = Steps(s)
+                            Values = MSRowValues(RowOrder, Enumerable.Range(0, NumObjs + 1).ToArray(), Function()
+                                                                                                      Dim V() As Double = Nothing
+                                                                                                      Call GetSummaryOutputVars(Index, NumObjs, Objs, V, ParamID, Units, TimeStep)
+                                                                                                      Return V
+                                                                                                  End Function)
                             Find_MaxMin_AbsoluteValues_In_Array(Values, NumObjs, High, Low)
                         End If
                         For i As Integer = 1 To NumObjs
