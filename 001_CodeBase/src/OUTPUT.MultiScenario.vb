@@ -136,6 +136,20 @@ Partial Module OUTPUT
     End Function
 
     ''' <summary>
+    ''' The values of the rows of an output table Grid with Selected Scenarios: row r's object
+    ''' (RowData) read by Getter (values by object) from the results of the row's scenario.
+    ''' </summary>
+    Public Function MSGridRowValues(ByVal Grid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic, ByVal Getter As Func(Of Double())) As Double()
+        Dim RowOrder(Grid.Rows - 1) As Integer
+        Dim Index(Grid.Rows - 1) As Integer
+        For r As Integer = 1 To Grid.Rows - 1
+            RowOrder(r) = MSOutputRowOrder(Grid, r)
+            Index(r) = CInt(Val(CStr(Grid.RowData(r))))
+        Next r
+        Return MSRowValues(RowOrder, Index, Getter)
+    End Function
+
+    ''' <summary>
     ''' Names row r of Grid (object number Number) after its scenario RowOrder(r) with Selected
     ''' Scenarios, keeps the scenario in the row's first cell's data (the unit change reads it,
     ''' a sort takes it along) and draws the row in the scenario's colour.
@@ -144,13 +158,21 @@ Partial Module OUTPUT
         If OutputData.MultiScenDisplay <> 1 Then Exit Sub
         Grid.set_TextMatrix(r, 0, Number & " " & MSOutputRowName(RowOrder(r)))
         Grid.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpData, r, 0) = RowOrder(r)
-        If RowOrder(r) > 0 Then Grid.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpBackColor, r, 0, r, Grid.Cols - 1) = ScenarioMgr.MSOutputScenarioColor(RowOrder(r))
+        Call SetMSOutputRowColour(Grid, r)
+    End Sub
+
+    ''' <summary>Draws row r of Grid in the colour of its scenario (MSOutputRowOrder), with Selected Scenarios.</summary>
+    Public Sub SetMSOutputRowColour(ByVal Grid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic, ByVal r As Integer)
+        Dim Order As Integer = MSOutputRowOrder(Grid, r)
+        If Order > 0 Then Grid.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpBackColor, r, 0, r, Grid.Cols - 1) = ScenarioMgr.MSOutputScenarioColor(Order)
     End Sub
 
     ''' <summary>The scenario (output order, 0 the current) of row r of an output table, as SetMSOutputRow keeps it.</summary>
     Public Function MSOutputRowOrder(ByVal Grid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic, ByVal r As Integer) As Integer
         If OutputData.MultiScenDisplay <> 1 Then Return 0
-        Return CInteger(CStr(Grid.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpData, r, 0)), False)
+        Dim Data As Object = Grid.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpData, r, 0)
+        If TypeOf Data Is Integer Then Return CInt(Data)
+        Return 0
     End Function
 
     ''' <summary>

@@ -34,6 +34,8 @@ Partial Friend Class OutputForm
                     Grid.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpBackColor, r, c) = Grid.BackColor
                     Grid.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpForeColor, r, c) = Grid.ForeColor
                 Next c
+                ' With Selected Scenarios, the row in its scenario's colour.
+                Call SetMSOutputRowColour(Grid, r)
                 Dim NumSets As Integer = If(IsPipe, PipeObj(Obj).NumDesignAlerts, JctObj(Obj).NumDesignAlerts)
                 For s As Integer = 1 To NumSets
                     Dim SetIndex As Integer = DesignAlertMgr.GetDAIndexFromSetID(If(IsPipe, PipeObj(Obj).DesignAlertSetID(s), JctObj(Obj).DesignAlertSetID(s)))

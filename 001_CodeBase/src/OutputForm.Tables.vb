@@ -81,7 +81,7 @@ Partial Friend Class OutputForm
         Dim NumRows As Integer
         Dim WorkingFormDialog As CancelForm
 
-        Dim CellData(,) As RENVEVIAGrid.AFTCellDataStruct
+        Dim CellData(,) As Object
         Dim PipeSlurryIndEnum As Integer
         Dim PipeTransientIND As Integer
 
@@ -292,7 +292,7 @@ Partial Friend Class OutputForm
             ' AddItem restores only text, so each cell's data object is copied here and written
             ' back after the rebuild.
             For Col = 0 To GridData.Cols - 1
-                CellData(x, Col) = CType(GridData.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpData, x, Col), RENVEVIAGrid.AFTCellDataStruct)
+                CellData(x, Col) = GridData.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpData, x, Col)
             Next Col
 
         Next x
@@ -339,6 +339,8 @@ Partial Friend Class OutputForm
             For Col = 0 To GridData.Cols - 1
                 GridData.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpData, x, Col) = CellData(SortIntegerData(x), Col)
             Next Col
+            ' With Selected Scenarios, each row in its scenario's colour again (its first cell's data).
+            Call SetMSOutputRowColour(GridData, x)
         Next x
 
         GridData.Visible = True
@@ -347,7 +349,8 @@ Partial Friend Class OutputForm
         If GridData.Tag IsNot Nothing Then
             ' The same mapping is passed on so that report output keeps the on-screen order.
             ' GridType 0 means the pipe table.
-            If GridData.Name = Me.GRD_PipeOutput.Name Or GridData.Tag.ToString = "Junction Output" Then 'If table has row bands
+            ' With Selected Scenarios the rows are no longer one for each object.
+            If OutputData.MultiScenDisplay <> 1 AndAlso (GridData.Name = Me.GRD_PipeOutput.Name Or GridData.Tag.ToString = "Junction Output") Then 'If table has row bands
                 If GridType = 0 Then
                     Call SolveMod.ReOrderMSOutputObj(COMPDATA.objtypesEnum.objtypePipe, SortIntegerData)
                 Else

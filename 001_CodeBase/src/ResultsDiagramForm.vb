@@ -984,6 +984,16 @@ Public Class ResultsDiagramForm
             NumLinesInRow = LocalGridRow
             TimeStepToSearch = -1
         End If
+        ' With Selected Scenarios, the compressor of the summary's row LocalGridRow in that row's
+        ' scenario (the summary keeps it with the row, MSOutputRowOrder).
+        Dim RowOrder() As Integer = {0, 0}
+        If OutputData.MultiScenDisplay = 1 Then
+            NumRows = 1
+            ReDim MSFileNo(1)
+            MSFileNo(1) = LocalJctIndex
+            NumLinesInRow = 1
+            RowOrder(1) = MSOutputRowOrder(FORMOutput.GRDLST_Summary(OutputForm.summarygridEnum.summarygridPump), LocalGridRow)
+        End If
         NumOfResultsSummaryRows = 18
         ReDim ParamNo(0 To NumOfResultsSummaryRows)
         ReDim ParamDispUnitsLabel(0 To NumOfResultsSummaryRows)
@@ -1049,7 +1059,15 @@ Public Class ResultsDiagramForm
                 ParamDispUnitsLabel(j) = "None" 'no units
             End If
             ' Fills MSOutputAverages for one parameter at a time; only row NumLinesInRow is kept.
-            Call GetPumpSumOutputVars(NumRows, MSFileNo, MSOutputAverages, ParamNo(j), ParamDispUnitsLabel(j), TimeStepToSearch, ViscousCorrections, True, TimeStepFromOne, MSFilesOpen)
+            If OutputData.MultiScenDisplay = 1 Then
+                MSOutputAverages = MSRowValues(RowOrder, {0, 1}, Function()
+                                                                     Dim V(1) As Double
+                                                                     Call GetPumpSumOutputVars(NumRows, MSFileNo, V, ParamNo(j), ParamDispUnitsLabel(j), TimeStepToSearch, ViscousCorrections, True, TimeStepFromOne, MSFilesOpen)
+                                                                     Return V
+                                                                 End Function)
+            Else
+                Call GetPumpSumOutputVars(NumRows, MSFileNo, MSOutputAverages, ParamNo(j), ParamDispUnitsLabel(j), TimeStepToSearch, ViscousCorrections, True, TimeStepFromOne, MSFilesOpen)
+            End If
             ResultsDiagValues(j) = MSOutputAverages(NumLinesInRow)
             ' Values not above the special-output flag threshold are shown as the NA text. Their
             ' units are cleared so no unit follows it.

@@ -109,6 +109,13 @@ End Sub
 
 
 		Call GetJctOutputVars(OutputsToGet, i, sNewUnits, -1, True, AllTimeSteps, bOpenedMultiScenFiles, 3)
+		' With Selected Scenarios, the value of each row of grid 0 (its junction in its scenario).
+		Dim MSRows As Boolean = (COMPDATA.OutputData.MultiScenDisplay = 1)
+		If MSRows Then OutputsToGet = MSGridRowValues(FORMOutput.GRDLST_JunctionOutput(0), Function()
+		                                                                                      Dim V() As Double = Nothing
+		                                                                                      Call GetJctOutputVars(V, i, sNewUnits, -1, True, AllTimeSteps, bOpenedMultiScenFiles, 3)
+		                                                                                      Return V
+		                                                                                  End Function)
 		Call Find_MaxMin_AbsoluteValues_In_Array(OutputsToGet, NumberOfPipes, mnOutputMax, mnOutputMin)
 
 
@@ -128,12 +135,13 @@ End Sub
 			' RowData of grid 0 holds the junction index for that row, which picks its value (the results are
 			' by index) and the typed grid below.
 			nColIndex = FORMOutput.GRDLST_JunctionOutput(0).RowData(nRowData)
+			Dim nValue As Integer = If(MSRows, nRowData, nColIndex)
 			' Values above the flag threshold are real results and are formatted against the
 			' column's range; values at or below it are flags shown as their text.
-			If OutputsToGet(nColIndex) > GetSpecialOutputFlags(0, True) Then
-				sItemString = FormattedNumber(OutputsToGet(nColIndex), mnOutputMin, mnOutputMax, COMPDATA.OutputData.Digits)
+			If OutputsToGet(nValue) > GetSpecialOutputFlags(0, True) Then
+				sItemString = FormattedNumber(OutputsToGet(nValue), mnOutputMin, mnOutputMax, COMPDATA.OutputData.Digits)
 			Else
-				sItemString = GetSpecialOutputText(OutputsToGet(nColIndex))
+				sItemString = GetSpecialOutputText(OutputsToGet(nValue))
 			End If
 
 			' Grid 0 receives every row in order; advancing its cursor keeps it in step with
@@ -146,8 +154,13 @@ End Sub
 
 			' The junction's typed grid gets the same text at the row whose RowData is that
 			' junction: after a sort grid 0 lists the junctions in another order.
+			' With Selected Scenarios, the row of the junction in the same scenario.
+			Dim nOrder As Integer = MSOutputRowOrder(FORMOutput.GRDLST_JunctionOutput(0), nRowData)
 			With FORMOutput.GRDLST_JunctionOutput(JctObj(nColIndex).JctType)
 				.Row = GridRowForObjIndex(FORMOutput.GRDLST_JunctionOutput(JctObj(nColIndex).JctType), nColIndex, 1)
+				Do While MSRows AndAlso .Row > 0 AndAlso MSOutputRowOrder(FORMOutput.GRDLST_JunctionOutput(JctObj(nColIndex).JctType), .Row) <> nOrder
+					.Row = GridRowForObjIndex(FORMOutput.GRDLST_JunctionOutput(JctObj(nColIndex).JctType), nColIndex, .Row + 1)
+				Loop
 				.TextMatrix(.Row, nLastDisplayCol) = sItemString
 			End With
 
@@ -240,22 +253,30 @@ End Sub
 		Dim OutputsToGet(NumberOfPipes) As Double
 		
 		Call GetPipeOutputVars(OutputsToGet, i, sNewUnits, -1, False, True, AllTimeSteps, bOpenedMultiScenFiles, 3)
+		' With Selected Scenarios, the value of each row (its pipe in its scenario).
+		Dim MSRows As Boolean = (COMPDATA.OutputData.MultiScenDisplay = 1)
+		If MSRows Then OutputsToGet = MSGridRowValues(FORMOutput.GRD_PipeOutput, Function()
+		                                                                           Dim V() As Double = Nothing
+		                                                                           Call GetPipeOutputVars(V, i, sNewUnits, -1, False, True, AllTimeSteps, bOpenedMultiScenFiles, 3)
+		                                                                           Return V
+		                                                                       End Function)
 		Call Find_MaxMin_AbsoluteValues_In_Array(OutputsToGet, NumberOfPipes, mnOutputMax, mnOutputMin)
 		
 		With FORMOutput.GRD_PipeOutput
 			For nRowData = 1 To NumberOfPipes
+				Dim nValue As Integer = If(MSRows, nRowData, CInt(.RowData(nRowData)))
 				' Parameter 89 is always shown in scientific notation, with Digits significant
 				' digits and no check for special flags. With Digits 4 the format is "0.000E+00",
 				' and 12346 shows as 1.235E+04. Digits must be at least 1, since New String
 				' rejects a negative count.
 				If i = 89 Then
 					sTempFormatStr = "0." & New String("0"c, COMPDATA.OutputData.Digits - 1) & "E+00"
-					sItemString = Format(OutputsToGet(.RowData(nRowData)), sTempFormatStr)
+					sItemString = Format(OutputsToGet(nValue), sTempFormatStr)
 				Else
-					If OutputsToGet(.RowData(nRowData)) > GetSpecialOutputFlags(0, True) Then
-						sItemString = FormattedNumber(OutputsToGet(.RowData(nRowData)), mnOutputMin, mnOutputMax, COMPDATA.OutputData.Digits)
+					If OutputsToGet(nValue) > GetSpecialOutputFlags(0, True) Then
+						sItemString = FormattedNumber(OutputsToGet(nValue), mnOutputMin, mnOutputMax, COMPDATA.OutputData.Digits)
 					Else
-						sItemString = GetSpecialOutputText(OutputsToGet(.RowData(nRowData)))
+						sItemString = GetSpecialOutputText(OutputsToGet(nValue))
 					End If
 				End If
 				.TextMatrix(nRowData, nLastDisplayCol) = sItemString
@@ -315,6 +336,10 @@ End Sub
 		' Returns the number of summary objects and their pointers; OutputsToGet is sized from
 		' that count.
 		Call GetMSRowIndexForSummary(Me.SummaryGridIndex, iFinalIndex1, nPointer)
+		' With Selected Scenarios, the steady summary's rows: each junction in each scenario shown.
+		Dim MSRows As Boolean = (COMPDATA.OutputData.MultiScenDisplay = 1 And Me.SummaryGridIndex Mod 2 = 1)
+		Dim RowOrder(iFinalIndex1) As Integer
+		If MSRows Then Call ExpandMSOutputRows(iFinalIndex1, nPointer, RowOrder)
 
 		Dim nSummaryType As Integer
 
@@ -424,6 +449,7 @@ End Sub
         ' slider's time step. For the transient ones it walks every saved step from 0 to
         ' TotalTimeSteps.
         For mnRowData = nSteps To TimeDelta Step NumberOfUsedVars
+            Dim Fill As Action = Sub()
             'ID of the parameter to print in the grid
             Select Case Me.SummaryGridIndex
                     Case OutputForm.summarygridEnum.summarygridPump
@@ -446,6 +472,17 @@ End Sub
                     Case OutputForm.summarygridEnum.summarygridTankTrans
                         Call GetTankSumOutputVars(iFinalIndex1, nPointer, OutputsToGet, i, sNewUnits, 0, True, mnRowData, False)
             End Select
+            End Sub
+            ' With Selected Scenarios, each row's value from its scenario's results.
+            If MSRows Then
+                OutputsToGet = MSRowValues(RowOrder, Enumerable.Range(0, iFinalIndex1 + 1).ToArray(), Function()
+                                                                                                        ReDim OutputsToGet(iFinalIndex1)
+                                                                                                        Fill()
+                                                                                                        Return OutputsToGet
+                                                                                                    End Function)
+            Else
+                Fill()
+            End If
             ' The range is found on each pass, so in transient summaries each saved time step is
             ' formatted against its own minimum and maximum.
             Call Find_MaxMin_AbsoluteValues_In_Array(OutputsToGet, iFinalIndex1, mnOutputMax, mnOutputMin)
@@ -454,7 +491,7 @@ End Sub
                 For nIndex1 = 1 To iFinalIndex1
                     ' The row whose RowData is this junction and, in a transient summary, whose time
                     ' is this step, as the table writes them: after a sort the rows are in another order.
-                    nColIndex = Enumerable.Range(1, .Rows - 1).First(Function(r) Val(CStr(.RowData(r))) = nPointer(nIndex1) AndAlso (nSummaryType = 0 OrElse .TextMatrix(r, 0) = FORMOutput.CurrentTimeText(mnRowData)))
+                    nColIndex = Enumerable.Range(1, .Rows - 1).First(Function(r) Val(CStr(.RowData(r))) = nPointer(nIndex1) AndAlso MSOutputRowOrder(FORMOutput.GRDLST_Summary(Me.SummaryGridIndex), r) = RowOrder(nIndex1) AndAlso (nSummaryType = 0 OrElse .TextMatrix(r, 0) = FORMOutput.CurrentTimeText(mnRowData)))
                     If OutputsToGet(nIndex1) > GetSpecialOutputFlags(0, True) Then
                         sItemString = FormattedNumber(OutputsToGet(nIndex1), mnOutputMin, mnOutputMax, COMPDATA.OutputData.Digits)
                     Else
