@@ -197,6 +197,69 @@ Public Class WorkspaceScenarioTests
         Return Manager
     End Function
 
+    ' The two-pressure model with two children of its base made by Create Child and each run by
+    ' Analysis, Run: HighP (J1 14.85 psia) and then LowP (J1 14.75). Output Control, Multi-Scenario:
+    ' Selected Scenarios, the scenarios ticked in Select Scenarios (Names), OK. Hand (laminar
+    ' isothermal air, JobTests): mdot = gc pi D^4 (P1^2 - P2^2) / (256 mu R T L), 6.626E-4 lbm/s
+    ' for HighP and 2.201E-4 for LowP.
+    Private Shared Sub TwoScenariosRunAndSelected(ByVal ParamArray Names() As String)
+        Dim Manager As ScenarioMgrControl = ModelWithAChild("HighP", 1)
+        JctObj(JctIndexFromTag(1)).JPresKnown.Pressure = 14.85!
+        FORMMDI.MNU_AnalysisRun()
+        Manager.TVW_Scenarios.SelectedNode = Manager.TVW_Scenarios.Nodes(0)
+        Dialogs.Answer(Of NameForm)(Sub(f)
+                                         f.TXT_Name.Text = "LowP"
+                                         f.BTN_OK.PerformClick()
+                                     End Sub)
+        KeepTheModelsFluid()
+        Click(Manager, Manager.tsb_CreateChild)
+        JctObj(JctIndexFromTag(1)).JPresKnown.Pressure = 14.75!
+        FORMMDI.MNU_AnalysisRun()
+        Dialogs.Answer(Of OutputPreferenceForm)(Sub(f)
+                                                    Dialogs.Answer(Of SelectScenario_Form)(Sub(s)
+                                                                                               For r As Integer = 1 To s.GRD_SelectScenarios.Rows - 1
+                                                                                                   If Names.Contains(s.GRD_SelectScenarios.TextMatrix(r, 1)) Then s.GRD_SelectScenarios.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpChecked, r, 0) = C1.Win.C1FlexGrid.Classic.CellCheckedSettings.flexChecked
+                                                                                               Next
+                                                                                               s.BTN_Ok.PerformClick()
+                                                                                           End Sub)
+                                                    f.OPT_DisplayType_SelectedScenarios.Checked = True
+                                                    f.BTN_OK.PerformClick()
+                                                End Sub)
+        FORMMDI.MNU_AnalysisOutput()
+    End Sub
+
+    ' Selected Scenarios, HighP and LowP ticked: each object has a row for each scenario, HighP's
+    ' (run before LowP was made current) first as listed, named "1 HighP" (short names), drawn in
+    ' the scenario's colour; the mass flows are the hand values (0.5 %), J1 the scenarios' own.
+    <Fact>
+    Public Sub SelectedScenariosShowARowForEachScenario()
+        OutputData.Digits = 8
+        TwoScenariosRunAndSelected("HighP", "LowP")
+        Assert.Empty(Dialogs.Messages)
+        Dim Pipes As RENVEVIAGrid = FORMOutput.GRD_PipeOutput
+        Assert.Equal({"1 HighP", "1 LowP"}, Enumerable.Range(1, Pipes.Rows - 1).Select(Function(r) Pipes.TextMatrix(r, 0)))
+        Dim Flow As Integer = Enumerable.Range(1, Pipes.Cols - 1).First(Function(c) Pipes.TextMatrix(0, c).StartsWith("Mass Flow Rate"))
+        Assert.InRange(CDbl(Pipes.TextMatrix(1, Flow)), 0.00066255 * 0.995, 0.00066255 * 1.005)
+        Assert.InRange(CDbl(Pipes.TextMatrix(2, Flow)), 0.00022010 * 0.995, 0.00022010 * 1.005)
+        For r As Integer = 1 To 2
+            Assert.Equal(ScenarioMgr.MSOutputScenarioColor(r), Pipes.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpBackColor, r, Flow))
+        Next
+        Dim Jcts As RENVEVIAGrid = FORMOutput.GRDLST_JunctionOutput(0)
+        Dim P As Integer = Enumerable.Range(1, Jcts.Cols - 1).First(Function(c) Jcts.TextMatrix(0, c).StartsWith("P Static In"))
+        Assert.Equal({"1 HighP", "1 LowP", "2 HighP", "2 LowP"}, Enumerable.Range(1, Jcts.Rows - 1).Select(Function(r) Jcts.TextMatrix(r, 0)))
+        Assert.Equal(14.85, CDbl(Jcts.TextMatrix(1, P)), 5)
+        Assert.Equal(14.75, CDbl(Jcts.TextMatrix(2, P)), 5)
+    End Sub
+
+    ' Selected Scenarios with the base scenario, never run, ticked too: it has no rows, and the
+    ' general output names it with its error (no output).
+    <Fact>
+    Public Sub SelectedScenarioWithoutResultsIsLeftOut()
+        TwoScenariosRunAndSelected("Base Scenario", "HighP", "LowP")
+        Assert.Equal({"1 HighP", "1 LowP"}, Enumerable.Range(1, FORMOutput.GRD_PipeOutput.Rows - 1).Select(Function(r) FORMOutput.GRD_PipeOutput.TextMatrix(r, 0)))
+        Assert.Contains("Scenario Base Scenario is not shown: it has no output (run it to create its output)", FORMOutput.LST_GeneralOutput.Items.Cast(Of Object).Select(Function(i) i.ToString()))
+    End Sub
+
     ' Answers the question a scenario's load asks about the test's air: the model's fluid is kept.
     Private Shared Sub KeepTheModelsFluid()
         Dialogs.Answer(Of GeneralOptionsForm)(Sub(f)
