@@ -17,13 +17,14 @@ Partial Module OUTPUT
     ''' <summary>
     ''' Opens the results of the scenarios shown beside the current one: each scenario of the
     ''' output order (ScenarioMgr.MSOutputScenarioIndex) is marked with its error, no output when
-    ''' no run kept its results (CScenario.PipeResultsArchive, set by each run's archive).
+    ''' no run kept its results (CScenario.PipeResultsArchive, set by each run's archive); the
+    ''' current scenario's are the solver's own.
     ''' </summary>
     Public Sub OpenMSOutputFiles()
         Dim o As Integer
         With ScenarioMgr
             For o = 1 To .NumMSOutputScenarios
-                If MSOutputScenarioResults(o) Is Nothing Then
+                If .MSOutputScenarioIndex(o) <> .CurrentNumber AndAlso MSOutputScenarioResults(o) Is Nothing Then
                     .MSOutputScenarioError(o) = MultiScenErrorEnum.multiscenerrorNoOutputFile
                 Else
                     .MSOutputScenarioError(o) = MultiScenErrorEnum.multiscenerrorNone
