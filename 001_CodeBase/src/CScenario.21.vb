@@ -217,6 +217,8 @@ Partial Friend Class CScenario
         Erase mvarGSCGoalArchiveData
         PipeResultsArchive = Nothing
         JctResultsArchive = Nothing
+        PipeObjArchive = Nothing
+        JctObjArchive = Nothing
 
     End Sub
 
@@ -262,6 +264,10 @@ Partial Friend Class CScenario
             If Not .mvarGSCGoalArchiveData Is Nothing Then mvarGSCGoalArchiveData = .mvarGSCGoalArchiveData.Clone
             PipeResultsArchive = .PipeResultsArchive
             JctResultsArchive = .JctResultsArchive
+            PipeObjArchive = .PipeObjArchive
+            JctObjArchive = .JctObjArchive
+            SystemDataArchive = .SystemDataArchive
+            FluidArchive = .FluidArchive
         End With
 
     End Sub
@@ -587,6 +593,7 @@ Partial Friend Class CScenario
         If PipeResultsArchive IsNot Nothing Then
             SolveMod.PipeResults = CType(PipeResultsArchive.Clone, SolveMod.PipeResultInfo())
             SolveMod.JctResults = CType(JctResultsArchive.Clone, SolveMod.JctResultInfo())
+            SolveMod.SetFluidModelState(FluidArchive)
         End If
         For k = 1 To System.Math.Min(mvarNumArchivePipes, MaxPipeIndex)
             PipeObj(k).UnarchiveOutput(mvarPipeArchiveData(k, SetNumber))

@@ -40,6 +40,15 @@ Partial Friend Class CScenario
     ''' </summary>
     Friend PipeResultsArchive() As SolveMod.PipeResultInfo
     Friend JctResultsArchive() As SolveMod.JctResultInfo
+    ''' <summary>
+    ''' What the output reads of the model of that run, kept with its results and read with them:
+    ''' its pipes and junctions (a scenario made current gets objects of its own), its system
+    ''' properties and the solver's fluid model (SolveMod.FluidModelState).
+    ''' </summary>
+    Friend PipeObjArchive() As CPipe
+    Friend JctObjArchive() As CJctCommon
+    Friend SystemDataArchive As COMPDATA.SystemProperties
+    Friend FluidArchive() As Object
     Private mvarGeneralDataArchive() As String
     Private mvarSpecialValveChange() As String
     Private mvarGenOptDataArchive() As String
@@ -396,6 +405,10 @@ Partial Friend Class CScenario
         Next k
         PipeResultsArchive = CType(CodeBase.SolveMod.PipeResults.Clone, SolveMod.PipeResultInfo())
         JctResultsArchive = CType(CodeBase.SolveMod.JctResults.Clone, SolveMod.JctResultInfo())
+        PipeObjArchive = CType(CodeBase.GlobalMod.PipeObj.Clone, CPipe())
+        JctObjArchive = CType(CodeBase.GlobalMod.JctObj.Clone, CJctCommon())
+        SystemDataArchive = COMPDATA.SystemData
+        FluidArchive = SolveMod.FluidModelState()
         ' This count is set to 0 here on every archive.
         mvarNumArchiveOptJcts = 0
         If CodeBase.GlobalMod.IsAutomatedSizingUsedAny Then

@@ -10,9 +10,13 @@ Partial Module OUTPUT
         All0_View0 = 0
     End Enum
 
-    ' The current scenario's results while another scenario's are read (UseMSOutputScenario).
+    ' The current scenario's results and model while another scenario's are read (UseMSOutputScenario).
     Private MSLivePipeResults() As SolveMod.PipeResultInfo
     Private MSLiveJctResults() As SolveMod.JctResultInfo
+    Private MSLivePipeObj() As CPipe
+    Private MSLiveJctObj() As CJctCommon
+    Private MSLiveSystemData As SystemProperties
+    Private MSLiveFluid() As Object
 
     ''' <summary>
     ''' Opens the results of the scenarios shown beside the current one: each scenario of the
@@ -49,12 +53,15 @@ Partial Module OUTPUT
 
     ''' <summary>
     ''' Makes the solver's result readers read the results of the scenario at output order
-    ''' OrderIndex; 0, or the current scenario's order, the current scenario's own results.
+    ''' OrderIndex, with the pipes, junctions, system properties and fluid model of its run;
+    ''' 0, or the current scenario's order, the current scenario's own. Nothing is changed while
+    ''' another scenario's are read: each caller puts the current one's back (0) in a Finally.
     ''' </summary>
     Public Sub UseMSOutputScenario(ByVal OrderIndex As Integer)
         If MSLivePipeResults IsNot Nothing Then
             SolveMod.PipeResults = MSLivePipeResults
             SolveMod.JctResults = MSLiveJctResults
+            PipeObj = MSLivePipeObj : JctObj = MSLiveJctObj : SystemData = MSLiveSystemData : SolveMod.SetFluidModelState(MSLiveFluid)
             MSLivePipeResults = Nothing
             MSLiveJctResults = Nothing
         End If
@@ -63,8 +70,13 @@ Partial Module OUTPUT
         If Scen Is Nothing Then Exit Sub
         MSLivePipeResults = SolveMod.PipeResults
         MSLiveJctResults = SolveMod.JctResults
+        MSLivePipeObj = PipeObj : MSLiveJctObj = JctObj : MSLiveSystemData = SystemData : MSLiveFluid = SolveMod.FluidModelState()
         SolveMod.PipeResults = Scen.PipeResultsArchive
         SolveMod.JctResults = Scen.JctResultsArchive
+        ' The readers go over the current model's indexes: those past the scenario's are empty.
+        PipeObj = Scen.PipeObjArchive : ReDim Preserve PipeObj(Math.Max(MaxPipeIndex, PipeObj.GetUpperBound(0)))
+        JctObj = Scen.JctObjArchive : ReDim Preserve JctObj(Math.Max(MaxJctIndex, JctObj.GetUpperBound(0)))
+        SystemData = Scen.SystemDataArchive : SolveMod.SetFluidModelState(Scen.FluidArchive)
     End Sub
 
     ''' <summary>
@@ -120,12 +132,12 @@ Partial Module OUTPUT
     ''' The values of the rows 1 to the end of RowOrder: for each scenario of RowOrder, Getter's
     ''' values from that scenario's results, of which row r takes entry Index(r).
     ''' </summary>
-    Public Function MSRowValues(ByVal RowOrder() As Integer, ByVal Index() As Integer, ByVal Getter As Func(Of Double())) As Double()
-        Dim Values(RowOrder.GetUpperBound(0)) As Double
+    Public Function MSRowValues(Of T)(ByVal RowOrder() As Integer, ByVal Index() As Integer, ByVal Getter As Func(Of T())) As T()
+        Dim Values(RowOrder.GetUpperBound(0)) As T
         Try
             For Each o As Integer In RowOrder.Skip(1).Distinct()
                 Call UseMSOutputScenario(o)
-                Dim V() As Double = Getter()
+                Dim V() As T = Getter()
                 For r As Integer = 1 To RowOrder.GetUpperBound(0)
                     If RowOrder(r) = o Then Values(r) = V(Index(r))
                 Next r

@@ -28,39 +28,47 @@ Partial Friend Class OutputForm
             Dim Summary As Integer = 2 * Array.IndexOf(SummaryKinds, ObjType) + 1
             Dim Shift As Integer = If(ObjType = COMPDATA.objtypesEnum.objtypePumpSummary, OutputData.ShowResultsDiagCol, 0)
             Dim Grid As RENVEVIAGrid = If(IsPipe, GRD_PipeOutput, If(Summaries, GRDLST_Summary(Summary), GRDLST_JunctionOutput(0)))
-            For r As Integer = 1 To Grid.Rows - 1
-                Dim Obj As Integer = CInt(Grid.RowData(r))
-                For c As Integer = 1 To Grid.Cols - 1
-                    Grid.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpBackColor, r, c) = Grid.BackColor
-                    Grid.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpForeColor, r, c) = Grid.ForeColor
-                Next c
-                ' With Selected Scenarios, the row in its scenario's colour.
-                Call SetMSOutputRowColour(Grid, r)
-                Dim NumSets As Integer = If(IsPipe, PipeObj(Obj).NumDesignAlerts, JctObj(Obj).NumDesignAlerts)
-                For s As Integer = 1 To NumSets
-                    Dim SetIndex As Integer = DesignAlertMgr.GetDAIndexFromSetID(If(IsPipe, PipeObj(Obj).DesignAlertSetID(s), JctObj(Obj).DesignAlertSetID(s)))
-                    If SetIndex = 0 Then Continue For
-                    With DesignAlertMgr.DesignAlertSet(SetIndex)
-                        If .DASetObjType <> ObjType Then Continue For
-                        Dim ParamsPast As Integer = 0
-                        Dim Marks As New List(Of Integer)
-                        For p As Integer = 1 To .NumDesignAlertParams
-                            Dim ParamsMarked As List(Of Integer) = OutputParamsPastAlert(ObjType, Obj, .DesignAlertParam(p), Summary)
-                            If ParamsMarked Is Nothing Then Continue For
-                            ParamsPast = ParamsPast + 1
-                            Marks.AddRange(ParamsMarked)
-                        Next p
-                        If ParamsPast = 0 Or (.ActionType = CDesignAlertSet.actiontypeEnum.actiontypeAll_AND And ParamsPast < .NumDesignAlertParams) Then Continue For
-                        AnyMet = True
-                        For c As Integer = 1 + Shift To Grid.Cols - 1
-                            If Marks.Contains(GetOutputParameterIndex(ObjType, c - Shift)) Then
-                                Grid.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpBackColor, r, c) = AlertBack
-                                Grid.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpForeColor, r, c) = AlertFore
-                            End If
-                        Next c
-                    End With
-                Next s
-            Next r
+            ' With Selected Scenarios, each row checked on its scenario's results and objects.
+            Try
+                For r As Integer = 1 To Grid.Rows - 1
+                    Call UseMSOutputScenario(MSOutputRowOrder(Grid, r))
+                    Dim Obj As Integer = CInt(Grid.RowData(r))
+                    For c As Integer = 1 To Grid.Cols - 1
+                        Grid.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpBackColor, r, c) = Grid.BackColor
+                        Grid.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpForeColor, r, c) = Grid.ForeColor
+                    Next c
+                    ' With Selected Scenarios, the row in its scenario's colour.
+                    Call SetMSOutputRowColour(Grid, r)
+                    ' A row of a scenario without the object (its run had fewer) has no results to check.
+                    If If(IsPipe, CObj(PipeObj(Obj)), JctObj(Obj)) Is Nothing Then Continue For
+                    Dim NumSets As Integer = If(IsPipe, PipeObj(Obj).NumDesignAlerts, JctObj(Obj).NumDesignAlerts)
+                    For s As Integer = 1 To NumSets
+                        Dim SetIndex As Integer = DesignAlertMgr.GetDAIndexFromSetID(If(IsPipe, PipeObj(Obj).DesignAlertSetID(s), JctObj(Obj).DesignAlertSetID(s)))
+                        If SetIndex = 0 Then Continue For
+                        With DesignAlertMgr.DesignAlertSet(SetIndex)
+                            If .DASetObjType <> ObjType Then Continue For
+                            Dim ParamsPast As Integer = 0
+                            Dim Marks As New List(Of Integer)
+                            For p As Integer = 1 To .NumDesignAlertParams
+                                Dim ParamsMarked As List(Of Integer) = OutputParamsPastAlert(ObjType, Obj, .DesignAlertParam(p), Summary)
+                                If ParamsMarked Is Nothing Then Continue For
+                                ParamsPast = ParamsPast + 1
+                                Marks.AddRange(ParamsMarked)
+                            Next p
+                            If ParamsPast = 0 Or (.ActionType = CDesignAlertSet.actiontypeEnum.actiontypeAll_AND And ParamsPast < .NumDesignAlertParams) Then Continue For
+                            AnyMet = True
+                            For c As Integer = 1 + Shift To Grid.Cols - 1
+                                If Marks.Contains(GetOutputParameterIndex(ObjType, c - Shift)) Then
+                                    Grid.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpBackColor, r, c) = AlertBack
+                                    Grid.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpForeColor, r, c) = AlertFore
+                                End If
+                            Next c
+                        End With
+                    Next s
+                Next r
+            Finally
+                Call UseMSOutputScenario(0)
+            End Try
         Next ObjType
         DesignAlertsExist = AnyMet
     End Sub

@@ -190,12 +190,14 @@ Partial Module SolveMod
                 If Len(Units) > 0 Then Header = Header & vbCrLf & "(" & Units & ")"
                 .set_TextMatrix(0, c, Header)
                 If TextOnly Then
-                    ' Names, sizes and the like are shown as their text.
-                    Dim Texts() As String = Nothing
-                    If IsPipe Then GetPipeInputVars(Texts, ParamID) Else GetJctInputVars(Texts, ParamID)
+                    ' Names, sizes and the like are shown as their text, each row's from its scenario.
+                    Dim Texts() As String = MSRowValues(RowOrder, Objs, Function()
+                                                                            Dim V() As String = Nothing
+                                                                            If IsPipe Then GetPipeInputVars(V, ParamID) Else GetJctInputVars(V, ParamID)
+                                                                            Return V
+                                                                        End Function)
                     For r = 1 To NumObjs
-                        Idx = Objs(r)
-                        If Texts IsNot Nothing AndAlso Idx <= Texts.GetUpperBound(0) Then .set_TextMatrix(r, c, Texts(Idx))
+                        .set_TextMatrix(r, c, Texts(r))
                     Next r
                     Continue For
                 End If

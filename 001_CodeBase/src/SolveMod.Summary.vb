@@ -71,19 +71,22 @@ Partial Module SolveMod
                     For s As Integer = 0 To Steps.Length - 1
                         ' In the output number format, on the column's smallest and largest magnitudes.
                         Dim Low, High As Double
+                        Dim TimeStep As Integer = Steps(s)
+                        Dim TextCells() As String = Nothing
                         If Not Param.TextOnlyOutput Then
-                            Dim TimeStep As Integer = Steps(s)
                             Values = MSRowValues(RowOrder, Enumerable.Range(0, NumObjs + 1).ToArray(), Function()
                                                                                                       Dim V() As Double = Nothing
                                                                                                       Call GetSummaryOutputVars(Index, NumObjs, Objs, V, ParamID, Units, TimeStep)
                                                                                                       Return V
                                                                                                   End Function)
                             Find_MaxMin_AbsoluteValues_In_Array(Values, NumObjs, High, Low)
+                        Else
+                            TextCells = MSRowValues(RowOrder, Enumerable.Range(0, NumObjs + 1).ToArray(), Function() Enumerable.Range(0, NumObjs + 1).Select(Function(k) If(k = 0 OrElse JctObj(Objs(k)) Is Nothing, "", SummaryText(Index, Objs(k), ParamID, TimeStep))).ToArray())
                         End If
                         For i As Integer = 1 To NumObjs
                             Dim Cell As String
                             If Param.TextOnlyOutput Then
-                                Cell = SummaryText(Index, Objs(i), ParamID, Steps(s))
+                                Cell = TextCells(i)
                             ElseIf Values(i) > GetSpecialOutputFlags(0, True) Then
                                 Cell = OutputNumberText(Values(i), Low, High)
                             Else

@@ -733,6 +733,20 @@ Module SolveMod
     End Function
 
     ''' <summary>
+    ''' The fluid model SetupFluidModel set up for the last run, which a scenario keeps with its
+    ''' results (CScenario.ArchiveData); SetFluidModelState puts such a one back.
+    ''' </summary>
+    Friend Function FluidModelState() As Object()
+        Return New Object() {FluidSource, FluidData, FluidRg, FluidGamma, FluidCp, FluidMuRef, FluidSutherlandS, FluidTc, FluidPc}
+    End Function
+
+    Friend Sub SetFluidModelState(ByVal State() As Object)
+        FluidSource = CType(State(0), FluidSourceEnum) : FluidData = CType(State(1), CFluid) : FluidRg = CDbl(State(2)) : FluidGamma = CDbl(State(3))
+        FluidCp = CDbl(State(4)) : FluidMuRef = CDbl(State(5)) : FluidSutherlandS = CDbl(State(6)) : FluidTc = CDbl(State(7)) : FluidPc = CDbl(State(8))
+        FluidLastP = -1
+    End Sub
+
+    ''' <summary>
     ''' Builds nodes and elements. Each junction has one node; a junction with two pipes and a
     ''' loss (JunctionLossK), a pump or compressor, a control valve or an internal relief valve
     ''' gets a second node so that its loss, pump or valve is an element between its inlet and

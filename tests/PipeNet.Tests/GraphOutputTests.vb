@@ -509,7 +509,7 @@ Public Class GraphOutputTests
 
     ' Picks the parameters Names of output type tab TabName (ot2 pipes, ot1 junctions, ot31 pipe
     ' transient) in the output control and adds them to the shown list.
-    Private Shared Sub AddOutputParams(ByVal frm As OutputPreferenceForm, ByVal TabName As String, ByVal ParamArray Names() As String)
+    Friend Shared Sub AddOutputParams(ByVal frm As OutputPreferenceForm, ByVal TabName As String, ByVal ParamArray Names() As String)
         frm.TBS_OutputType.SelectedTab = frm.TBS_OutputType.TabPages(TabName)
         GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm.TBS_OutputType, {EventArgs.Empty})
         For Each Name As String In Names

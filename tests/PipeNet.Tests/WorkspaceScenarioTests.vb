@@ -215,7 +215,14 @@ Public Class WorkspaceScenarioTests
         Click(Manager, Manager.tsb_CreateChild)
         JctObj(JctIndexFromTag(1)).JPresKnown.Pressure = 14.75!
         FORMMDI.MNU_AnalysisRun()
+        ShowSelectedScenarios(Names)
+    End Sub
+
+    ' Output Control: the pipe parameters PipeParams added; Multi-Scenario: Selected Scenarios,
+    ' the scenarios ticked in Select Scenarios (Names), OK; then Analysis, Output.
+    Private Shared Sub ShowSelectedScenarios(ByVal Names() As String, ByVal ParamArray PipeParams() As String)
         Dialogs.Answer(Of OutputPreferenceForm)(Sub(f)
+                                                    If PipeParams.Length > 0 Then GraphOutputTests.AddOutputParams(f, "ot2", PipeParams)
                                                     Dialogs.Answer(Of SelectScenario_Form)(Sub(s)
                                                                                                For r As Integer = 1 To s.GRD_SelectScenarios.Rows - 1
                                                                                                    If Names.Contains(s.GRD_SelectScenarios.TextMatrix(r, 1)) Then s.GRD_SelectScenarios.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpChecked, r, 0) = C1.Win.C1FlexGrid.Classic.CellCheckedSettings.flexChecked
@@ -258,6 +265,36 @@ Public Class WorkspaceScenarioTests
         TwoScenariosRunAndSelected("Base Scenario", "HighP", "LowP")
         Assert.Equal({"1 HighP", "1 LowP"}, Enumerable.Range(1, FORMOutput.GRD_PipeOutput.Rows - 1).Select(Function(r) FORMOutput.GRD_PipeOutput.TextMatrix(r, 0)))
         Assert.Contains("Scenario Base Scenario is not shown: it has no output (run it to create its output)", FORMOutput.LST_GeneralOutput.Items.Cast(Of Object).Select(Function(i) i.ToString()))
+    End Sub
+
+    ' The base (P1 1000 ft) and its child Longer (P1 2000 ft in the pipe window), each run, the
+    ' base current, both selected: each row has its own scenario's length and flow, Longer's from
+    ' the pipes and results of its run. Hand (laminar isothermal air, as above): 4.4005E-4 lbm/s
+    ' at 1000 ft, half at 2000 ft.
+    <Fact>
+    Public Sub SelectedScenariosRowsShowTheirOwnScenariosPipe()
+        OutputData.Digits = 8
+        Dim Manager As ScenarioMgrControl = ModelWithAChild("Longer", 1)
+        Dialogs.Answer(Of PipeForm)(Sub(f)
+                                        f.TXT_Length.Text = "2000"
+                                        f.BTN_OK.PerformClick()
+                                    End Sub)
+        FORMWorkspace.WorkspacePipeIndex = 1
+        OpenSpecWindow()
+        FORMMDI.MNU_AnalysisRun()
+        Manager.TVW_Scenarios.SelectedNode = Manager.TVW_Scenarios.Nodes(0)
+        KeepTheModelsFluid()
+        Manager.LoadSelectedScenario(Manager.TVW_Scenarios, True)
+        FORMMDI.MNU_AnalysisRun()
+        ShowSelectedScenarios({"Base Scenario", "Longer"}, "Length")
+        Assert.Empty(Dialogs.Messages)
+        Dim Pipes As RENVEVIAGrid = FORMOutput.GRD_PipeOutput
+        Assert.Equal({"1 Base Scenario", "1 Longer"}, Enumerable.Range(1, Pipes.Rows - 1).Select(Function(r) Pipes.TextMatrix(r, 0)))
+        Dim Length As Integer = Enumerable.Range(1, Pipes.Cols - 1).First(Function(c) Pipes.TextMatrix(0, c).StartsWith("Length"))
+        Dim Flow As Integer = Enumerable.Range(1, Pipes.Cols - 1).First(Function(c) Pipes.TextMatrix(0, c).StartsWith("Mass Flow Rate"))
+        Assert.Equal({1000.0, 2000.0}, {CDbl(Pipes.TextMatrix(1, Length)), CDbl(Pipes.TextMatrix(2, Length))})
+        Assert.InRange(CDbl(Pipes.TextMatrix(1, Flow)), 0.00044005 * 0.995, 0.00044005 * 1.005)
+        Assert.InRange(CDbl(Pipes.TextMatrix(2, Flow)), 0.00022002 * 0.995, 0.00022002 * 1.005)
     End Sub
 
     ' Answers the question a scenario's load asks about the test's air: the model's fluid is kept.
