@@ -1401,20 +1401,25 @@ Module SolveMod
     ''' Mass flow (lbm/sec, positive from ElemFrom to ElemTo) through the junction loss of element
     ''' e whose pressure drop is a law of the flow (JunctionLossDP, rising with the flow, times the
     ''' junction's design factor): the flow at which it equals the pressure difference, by
-    ''' bisection, at the upstream density.
+    ''' bisection, at the upstream density. A law that gives no such drop at any flow (a resistance
+    ''' curve of zero drop, or left empty) is a loss of none: a steep line, as a check valve's of K 0.
     ''' </summary>
     Private Function LawFlow(ByVal e As Integer, ByVal Pa As Double, ByVal Pb As Double) As Double
         Dim Up As Integer = If(Pa >= Pb, ElemFrom(e), ElemTo(e))
         Dim Rho As Double = FluidDensity(Math.Max(Math.Max(Pa, Pb), 0.0001), NodeT(Up))
         Dim DF As Double = If(JctObj(ElemObj(e)).DesignFactor > 0, JctObj(ElemObj(e)).DesignFactor, 1)
+        Dim Mdot As Double
 
         If Pa = Pb Then Return 0
-        Return Math.Sign(Pa - Pb) * FlowAtDrop(Function(M) DF * JunctionLossDP(ElemObj(e), ElemArea(e), M, Rho, NodeT(Up)), Math.Abs(Pa - Pb))
+        Mdot = FlowAtDrop(Function(M) DF * JunctionLossDP(ElemObj(e), ElemArea(e), M, Rho, NodeT(Up)), Math.Abs(Pa - Pb))
+        If Double.IsPositiveInfinity(Mdot) Then Return CV_CONDUCTANCE * (Pa - Pb)
+        Return Math.Sign(Pa - Pb) * Mdot
     End Function
 
     ''' <summary>
     ''' Flow (lbm/sec, not negative) at which DropAt, rising with the flow, reaches DP: by doubling
-    ''' a bracket from 1 lbm/sec and bisection; no flow when DropAt is there already at no flow.
+    ''' a bracket from 1 lbm/sec and bisection; no flow when DropAt is there already at no flow, an
+    ''' infinite one when DropAt stays below DP up to 2^60 lbm/sec.
     ''' </summary>
     Private Function FlowAtDrop(ByVal DropAt As Func(Of Double, Double), ByVal DP As Double) As Double
         Dim MLo As Double = 0
@@ -1427,6 +1432,7 @@ Module SolveMod
             MHi = 2 * MHi
             i += 1
         Loop
+        If DropAt(MHi) < DP Then Return Double.PositiveInfinity
         For i = 1 To 200
             Dim MMid As Double = (MLo + MHi) / 2
             If DropAt(MMid) < DP Then MLo = MMid Else MHi = MMid

@@ -1131,4 +1131,26 @@ Public Class SolverTests
         Assert.InRange(Curve.Points(1).Values(0), 15.65453 * 0.995, 15.65453 * 1.005)
     End Sub
 
+    ' Valve J2 on its resistance curve with the curve grid left empty (no drop at any flow, as a
+    ' tab-separated file imported with the Comma separator leaves it): a valve with no loss, as one
+    ' of K 0 (the run doubled the flow to 2^60 lbm/s at each call and did not end). Hand: the two
+    ' pipes alone, as in CheckValveWithNoLossClosesAgainstItsDirection: 0.123277 lbm/s, J2 17.5655
+    ' psia on both sides.
+    <Fact>
+    Public Sub ValveCurveOfNoDropIsAValveWithNoLoss()
+        Dim j As Integer = BuildJunctionModel(JunctionTypeEnum.VALVE, 1)
+        SolutionData.MaxIterations = 100
+        SetInWindow(Of ValveForm)(j, Sub(f)
+                                         f.OPT_Loss_ResistanceCurve.Checked = True
+                                         f.BTN_OK.PerformClick()
+                                     End Sub)
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(PipeResults(2).Mdot, 0.123277 * 0.999, 0.123277 * 1.001)
+        Assert.InRange(JctResults(j).PStagIn, 17.5655 - 0.002, 17.5655 + 0.002)
+        Assert.InRange(JctResults(j).PStagOut, 17.5655 - 0.002, 17.5655 + 0.002)
+    End Sub
+
 End Class
