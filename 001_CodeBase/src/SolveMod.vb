@@ -1850,7 +1850,8 @@ Module SolveMod
         Dim dP() As Double
         Dim dmA, dmB, h, Ff, Scale, MaxRelDP, MaxRelRes, RelTolP, RelTolF, Relax As Double
         Dim NodeThru() As Double
-        Dim MaxRelDPNode, MaxRelResNode As Integer
+        Dim MaxRelDPNode, MaxRelResNode, MaxAbsDPNode, MaxAbsDMPipe, MaxRelDMPipe As Integer
+        Dim MaxAbsDM, MaxRelDM As Double
         Dim StateChanged As Boolean
         Dim AbsTolP, AbsTolF, AbsTolH, RelTolT, FlowRelax, MaxAbsDP, MaxAbsRes, MaxAbsDT, MaxRelDT As Double
         Dim FlowVol As Boolean
@@ -1906,9 +1907,15 @@ Module SolveMod
             Call UpdateTeeLosses()
             StaticChange = UpdateStaticPressures()
             Dim Flow(NumElems) As Double
+            MaxAbsDM = 0 : MaxRelDM = 0 : MaxAbsDMPipe = 0 : MaxRelDMPipe = 0
             For e = 1 To NumElems
                 Flow(e) = ElementFlow(e, NodeP(ElemFrom(e)), NodeP(ElemTo(e)), ElemFf(e))
-                ElemMdot(e) += FlowRelax * (Flow(e) - ElemMdot(e))
+                Dim DM As Double = FlowRelax * (Flow(e) - ElemMdot(e))
+                ElemMdot(e) += DM
+                'the history's largest change of a pipe's flow, and the largest relative to its new flow
+                Dim RelDM As Double = Math.Abs(DM) / Math.Max(Math.Abs(ElemMdot(e)), 0.0000000001)
+                If ElemKind(e) = 1 AndAlso Math.Abs(DM) > MaxAbsDM Then MaxAbsDM = Math.Abs(DM) : MaxAbsDMPipe = ElemObj(e)
+                If ElemKind(e) = 1 AndAlso RelDM > MaxRelDM Then MaxRelDM = RelDM : MaxRelDMPipe = ElemObj(e)
             Next e
             TBefore = CType(NodeT.Clone(), Double())
             Call BalanceEnergy()
@@ -1985,6 +1992,7 @@ Module SolveMod
             MaxRelDP = 0
             MaxRelDPNode = 0
             MaxAbsDP = 0
+            MaxAbsDPNode = 0
             If NumEqn > 0 Then
                 For i = 1 To NumEqn
                     dP(i) = -Res(i)
@@ -2042,7 +2050,10 @@ Module SolveMod
                             MaxRelDP = Math.Abs(Change) / NodeP(n)
                             MaxRelDPNode = n
                         End If
-                        MaxAbsDP = Math.Max(MaxAbsDP, Math.Abs(Change))
+                        If Math.Abs(Change) > MaxAbsDP Then
+                            MaxAbsDP = Math.Abs(Change)
+                            MaxAbsDPNode = n
+                        End If
                         NodeP(n) = Math.Min(Math.Max(NodeP(n) + Relax * Change, PLimLo), PLimHi)
                     End If
                 Next n
@@ -2051,8 +2062,8 @@ Module SolveMod
             MaxRelDP = Math.Max(MaxRelDP, StaticChange)
             SolverMaxRelPressureChange = MaxRelDP
             SolverMaxRelFlowImbalance = MaxRelRes
-            Call AddHistory("P", Iter, MaxRelDP, MaxRelDPNode)
-            Call AddHistory("F", Iter, MaxRelRes, MaxRelResNode)
+            Call AddHistory("P", Iter, MaxAbsDP, MaxRelDP, MaxAbsDPNode, MaxRelDPNode)
+            Call AddHistory("F", Iter, MaxAbsDM, MaxRelDM, MaxAbsDMPipe, MaxRelDMPipe)
 
             If ShowProgress Then
                 FORMIterate.ShowIteration(Iter, MaxIter, MaxRelDP, RelTolP, MaxRelRes, RelTolF)
@@ -2313,7 +2324,13 @@ Module SolveMod
         Return True
     End Function
 
-    Private Sub AddHistory(ByVal HType As String, ByVal Iter As Integer, ByVal MaxRel As Double, ByVal Node As Integer)
+    ''' <summary>
+    ''' Adds a row of the iteration history: the largest absolute and relative change of the
+    ''' iteration, MaxAbs and MaxRel, of a pressure (HType "P", psi; AbsAt and RelAt their nodes)
+    ''' or of a pipe's flow ("F", lbm/sec; AbsAt and RelAt their pipes), each named by the
+    ''' number of its junction or pipe (none when 0).
+    ''' </summary>
+    Private Sub AddHistory(ByVal HType As String, ByVal Iter As Integer, ByVal MaxAbs As Double, ByVal MaxRel As Double, ByVal AbsAt As Integer, ByVal RelAt As Integer)
         If SolutionData.KeepHistory = 0 And HistoryNumber >= 1000 Then Exit Sub
         HistoryNumber += 1
         If HistoryNumber > History.GetUpperBound(0) Then ReDim Preserve History(HistoryNumber + 100)
@@ -2324,11 +2341,14 @@ Module SolveMod
             .P_Local = 0
             .TH_Total = Iter
             .TH_Local = 0
-            .MaxResAbs = MaxRel
+            .MaxResAbs = MaxAbs
             .MaxResRel = MaxRel
-            If Node > 0 Then
-                .MaxJctAbs = JctObj(NodeJct(Node)).Number
-                .MaxJctRel = .MaxJctAbs
+            If HType = "F" Then
+                If AbsAt > 0 Then .MaxPipeAbs = PipeObj(AbsAt).Number
+                If RelAt > 0 Then .MaxPipeRel = PipeObj(RelAt).Number
+            Else
+                If AbsAt > 0 Then .MaxJctAbs = JctObj(NodeJct(AbsAt)).Number
+                If RelAt > 0 Then .MaxJctRel = JctObj(NodeJct(RelAt)).Number
             End If
         End With
     End Sub

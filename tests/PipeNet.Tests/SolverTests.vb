@@ -1153,4 +1153,53 @@ Public Class SolverTests
         Assert.InRange(JctResults(j).PStagOut, 17.5655 - 0.002, 17.5655 + 0.002)
     End Sub
 
+    ' The progress window's History after a run stopped at its iteration limit (2 in the Solution
+    ' Control): J1 45 psia, P1, branch J2, P2, J3 14.7 psia, air at 80 deg. F (539.67 R, mu
+    ' 1.23982E-5 lbm/ft-s by Sutherland), pipes of 1250 ft x 0.08 ft, Lumped Isothermal at 80 deg.
+    ' F. Hand, Newton on J2 with the isothermal law (f by Colebrook): J2 starts at 29.85 psia;
+    ' iteration 1 gives the pipes 0.045860 and 0.034217 lbm/s (from none: P1's change the largest,
+    ' each 1 of its flow) and moves J2 3.8153 psi (0.12782 of 29.85); iteration 2, at 33.6653 psia,
+    ' 0.040081 and 0.040649 lbm/s (P2's change 0.0064315, 0.15822 of its flow, the largest) and
+    ' 0.16835 psi (0.0050007). Each flow row had named P0 and shown its relative value as the
+    ' absolute one.
+    <Fact>
+    Public Sub IterationHistoryNamesTheLargestChangesWithTheirValues()
+        BuildJunctionModel(JunctionTypeEnum.BRANCH, 1)
+        For Each Jct As Single() In {New Single() {1, 45}, New Single() {3, 14.7}}
+            With JctObj(JctIndexFromTag(CInt(Jct(0))))
+                .JPresKnown.Pressure = Jct(1)
+                .JPresKnown.Temperature = 80
+                .IsJctDefined(False, False)
+            End With
+        Next
+        For p As Integer = 1 To 2
+            PipeObj(p).ClearAllLengthSegments() : PipeObj(p).AddLengthSegment(1250) : PipeObj(p).ID = 0.08 : PipeObj(p).IsPipeDefined(True)
+        Next
+        SetSolutionControl(Sub(f)
+                               f.TXT_IsothermalTemperature.Text = "80"
+                               Change_ComboBox_ListIndex(f.CMB_IsothermalTemperatureUnits, "deg. F", False, False, False)
+                               f.TXT_MaxIterations.Text = "2"
+                               f.BTN_OK.PerformClick()
+                           End Sub)
+        FORMMDI.MNU_AnalysisRun()
+        Assert.StartsWith("The solution did not converge", Assert.Single(Dialogs.Messages))
+        Dim Rows As New List(Of String())
+        Dialogs.Answer(Of HistoryForm)(Sub(f)
+                                           For r As Integer = 1 To f.GRD_History.Rows - 1
+                                               Rows.Add(Enumerable.Range(0, 10).Select(Function(c) f.GRD_History.get_TextMatrix(r, c)).ToArray())
+                                           Next r
+                                           f.BTN_Close.PerformClick()
+                                       End Sub)
+
+        FORMIterate.BTN_History.PerformClick()
+
+        Dim Hand()() As Object = {New Object() {"Pressure", 3.8153, 0.12782, "J2"}, New Object() {"Flow", 0.04586, 1.0, "P1"}, New Object() {"Pressure", 0.16835, 0.0050007, "J2"}, New Object() {"Flow", 0.0064315, 0.15822, "P2"}}
+        Assert.Equal(4, Rows.Count)
+        For r As Integer = 0 To 3
+            Assert.Equal({CStr(Hand(r)(0)), CStr(Hand(r)(3)), CStr(Hand(r)(3))}, {Rows(r)(0), Rows(r)(8), Rows(r)(9)})
+            Assert.InRange(Double.Parse(Rows(r)(6), Globalization.CultureInfo.InvariantCulture), CDbl(Hand(r)(1)) * 0.999, CDbl(Hand(r)(1)) * 1.001)
+            Assert.InRange(Double.Parse(Rows(r)(7), Globalization.CultureInfo.InvariantCulture), CDbl(Hand(r)(2)) * 0.999, CDbl(Hand(r)(2)) * 1.001)
+        Next r
+    End Sub
+
 End Class
