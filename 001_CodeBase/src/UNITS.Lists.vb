@@ -79,8 +79,8 @@ Partial Module UNITS
             If Family >= 0 And Family <= UBound(UnitFamily) And Len(UnitName) > 0 Then
                 With UnitFamily(Family)
                     .AddUnitType(UnitName, UnitSystem, 1, AddFluidComma(Description), eSource.vbRENVEVIASourceCustom)
-                    .UnitType(.NumUnits).ConvertMultiply = Multiply
-                    .UnitType(.NumUnits).ConvertAdd = Offset
+                    .UnitType(.NewUnitTypeIndex).ConvertMultiply = Multiply
+                    .UnitType(.NewUnitTypeIndex).ConvertAdd = Offset
                 End With
             End If
         Next i

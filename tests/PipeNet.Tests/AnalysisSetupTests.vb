@@ -614,4 +614,50 @@ Public Class AnalysisSetupTests
         Assert.Equal("Total of All Model Costs = 495  U.S. Dollars", FORMOutput.LST_GeneralOutput.Items.Cast(Of Object).Last().ToString())
     End Sub
 
+    ' Options, Show/Hide Unit Items, Monetary Units: a custom unit made there and set as the
+    ' default is read back at the next start onto its own unit.
+    <Fact>
+    Public Sub CustomUnitSetAsDefaultIsReadBackAtStart()
+        Dim Ini As String = IO.File.ReadAllText(INI_FileName)
+        Dim EditShown As String = Nothing
+        Dim MenuClick As Action(Of OptionsUnitItems, ToolStripItem) = Sub(U, Item) GetType(ToolStrip).GetMethod("OnItemClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(U.mCustomUnit, {New ToolStripItemClickedEventArgs(Item)})
+        Try
+            For Each Start As Integer In {1, 2}
+                Dialogs.Answer(Of UserOptionsForm)(
+                    Sub(f)
+                        f.TVW_Options.SelectedNode = f.TVW_Options.Nodes.Find("UnitsItemsKey", True)(0)
+                        Dim U As OptionsUnitItems = f.PNL_UserOptionControlFrame.Controls.OfType(Of OptionsUnitItems)().First()
+                        U.LST_UnitFamily.SelectedIndex = U.LST_UnitFamily.AFTListGetIndex(MONETARY_UNITS)
+                        If Start = 1 Then
+                            Dialogs.Answer(Of CustomUnitForm)(Sub(c)
+                                                                  c.TXT_Name.Text = "Euro"
+                                                                  c.TXT_Multiply.Text = "1.25"
+                                                                  c.BTN_OK.PerformClick()
+                                                              End Sub)
+                            MenuClick(U, U.mCustomUnitNew)
+                            Dialogs.AnswerMessage(DialogResult.Yes)
+                            f.BTN_SetAsDefault.PerformClick()
+                        Else
+                            U.LST_UnitsUsed.SelectedIndex = U.LST_UnitsUsed.AFTListGetIndex("Euro")
+                            Dialogs.Answer(Of CustomUnitForm)(Sub(c)
+                                                                  EditShown = c.TXT_Name.Text & " " & c.TXT_Multiply.Text
+                                                                  c.BTN_Cancel.PerformClick()
+                                                              End Sub)
+                            MenuClick(U, U.mCustomUnitEdit)
+                        End If
+                        f.BTN_OK.PerformClick()
+                    End Sub)
+                WorkspaceScenarioTests.ClickCommand(FORMMenus.tb_Tools_Options)
+                ' The program closed and started again.
+                If Start = 1 Then CloseMainWindow() : OpenMainWindow()
+            Next
+        Finally
+            IO.File.WriteAllText(INI_FileName, Ini)
+        End Try
+        Assert.Equal("Euro 1.25", EditShown)
+        With UnitFamily(MONETARY_UNITS)
+            Assert.Equal(1.0, .UnitType(.GetCustomIndex("U.S. Dollars")).ConvertMultiply)
+        End With
+    End Sub
+
 End Class
