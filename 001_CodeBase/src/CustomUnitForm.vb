@@ -87,9 +87,10 @@ Friend Class CustomUnitForm
         End If
 
         With UnitFamily(FamilyType)
-            ' An edited unit is replaced by its new definition.
-            If UnitIndex > 0 Then .DeleteUnitType(.UnitType(UnitIndex).Name)
-            .AddUnitType(NewName, CMB_UnitSystem.SelectedIndex, UF_ENABLED, Trim(TXT_Description.Text), UNITS.eSource.vbRENVEVIASourceCustom)
+            ' An edited unit is replaced by its new definition, shown or hidden as it was.
+            Dim Status As Integer = UF_ENABLED
+            If UnitIndex > 0 Then Status = .UnitType(UnitIndex).Status : .DeleteUnitType(.UnitType(UnitIndex).Name)
+            .AddUnitType(NewName, CMB_UnitSystem.SelectedIndex, Status, Trim(TXT_Description.Text), UNITS.eSource.vbRENVEVIASourceCustom)
             With .UnitType(.NewUnitTypeIndex)
                 .ConvertMultiply = Multiply
                 .ConvertAdd = CSingle(TXT_Add.Text, False, False)
