@@ -274,6 +274,16 @@ Partial Friend Class OutputPreferenceForm
         ' The grid is sized after all rows are added, so the size accounts for every scenario.
         SizeMultiScenColorGrid()
 
+        ' Only 0 and 1 are handled. Any other value leaves both display options unchanged. It
+        ' comes first: choosing Selected Scenarios places the current scenario in order, and its
+        ' stored place is set below.
+        Select Case OutputData.MultiScenDisplay
+            Case 0
+                OPT_DisplayType_CurrentScenario.Checked = True
+            Case 1
+                OPT_DisplayType_SelectedScenarios.Checked = True
+        End Select
+
         ' Any other value leaves both name format options as they were.
         Select Case ScenarioMgr.MSOutputNameFormat
             Case CScenarioManager.outscenNameEnum.outscenNameShort
@@ -289,14 +299,6 @@ Partial Friend Class OutputPreferenceForm
                 OPT_DisplayCurrentScenario_OrderListed.Checked = True
             Case CScenarioManager.outscenDispCurrentEnum.outscenDispCurrentBoth
                 OPT_DisplayCurrentScenario_Both.Checked = True
-        End Select
-
-        ' Only 0 and 1 are handled. Any other value leaves both display options unchanged.
-        Select Case OutputData.MultiScenDisplay
-            Case 0
-                OPT_DisplayType_CurrentScenario.Checked = True
-            Case 1
-                OPT_DisplayType_SelectedScenarios.Checked = True
         End Select
 
         ' Sets default for databases

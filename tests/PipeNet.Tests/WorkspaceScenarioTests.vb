@@ -260,6 +260,22 @@ Public Class WorkspaceScenarioTests
         Assert.Contains("Scenario Base Scenario is not shown: it has no output (run it to create its output)", FORMOutput.LST_GeneralOutput.Items.Cast(Of Object).Select(Function(i) i.ToString()))
     End Sub
 
+    ' Display Current Scenario "Both" (LowP current): LowP first and in its place; Output Control
+    ' opened again and OK'd keeps it (its load chose Selected Scenarios after the stored place,
+    ' which that choice reset to the order listed).
+    <Fact>
+    Public Sub DisplayCurrentScenarioKeepsItsPlaceWhenOutputControlIsOpenedAgain()
+        TwoScenariosRunAndSelected("HighP", "LowP")
+        For Each Both As Boolean In {True, False}
+            Dialogs.Answer(Of OutputPreferenceForm)(Sub(f)
+                                                        If Both Then f.OPT_DisplayCurrentScenario_Both.Checked = True
+                                                        f.BTN_OK.PerformClick()
+                                                    End Sub)
+            FORMMDI.MNU_AnalysisOutput()
+            Assert.Equal({"1 LowP", "1 HighP", "1 LowP"}, Enumerable.Range(1, FORMOutput.GRD_PipeOutput.Rows - 1).Select(Function(r) FORMOutput.GRD_PipeOutput.TextMatrix(r, 0)))
+        Next
+    End Sub
+
     ' Answers the question a scenario's load asks about the test's air: the model's fluid is kept.
     Private Shared Sub KeepTheModelsFluid()
         Dialogs.Answer(Of GeneralOptionsForm)(Sub(f)
