@@ -1415,20 +1415,25 @@ Module SolveMod
     ''' Mass flow (lbm/sec, positive from ElemFrom to ElemTo) through the junction loss of element
     ''' e whose pressure drop is a law of the flow (JunctionLossDP, rising with the flow, times the
     ''' junction's design factor): the flow at which it equals the pressure difference, by
-    ''' bisection, at the upstream density.
+    ''' bisection, at the upstream density. A law that gives no such drop at any flow (a resistance
+    ''' curve of zero drop, or left empty) is a loss of none: a steep line, as a check valve's of K 0.
     ''' </summary>
     Private Function LawFlow(ByVal e As Integer, ByVal Pa As Double, ByVal Pb As Double) As Double
         Dim Up As Integer = If(Pa >= Pb, ElemFrom(e), ElemTo(e))
         Dim Rho As Double = FluidDensity(Math.Max(Math.Max(Pa, Pb), 0.0001), NodeT(Up))
         Dim DF As Double = If(JctObj(ElemObj(e)).DesignFactor > 0, JctObj(ElemObj(e)).DesignFactor, 1)
+        Dim Mdot As Double
 
         If Pa = Pb Then Return 0
-        Return Math.Sign(Pa - Pb) * FlowAtDrop(Function(M) DF * JunctionLossDP(ElemObj(e), ElemArea(e), M, Rho, NodeT(Up)), Math.Abs(Pa - Pb))
+        Mdot = FlowAtDrop(Function(M) DF * JunctionLossDP(ElemObj(e), ElemArea(e), M, Rho, NodeT(Up)), Math.Abs(Pa - Pb))
+        If Double.IsPositiveInfinity(Mdot) Then Return CV_CONDUCTANCE * (Pa - Pb)
+        Return Math.Sign(Pa - Pb) * Mdot
     End Function
 
     ''' <summary>
     ''' Flow (lbm/sec, not negative) at which DropAt, rising with the flow, reaches DP: by doubling
-    ''' a bracket from 1 lbm/sec and bisection; no flow when DropAt is there already at no flow.
+    ''' a bracket from 1 lbm/sec and bisection; no flow when DropAt is there already at no flow, an
+    ''' infinite one when DropAt stays below DP up to 2^60 lbm/sec.
     ''' </summary>
     Private Function FlowAtDrop(ByVal DropAt As Func(Of Double, Double), ByVal DP As Double) As Double
         Dim MLo As Double = 0
@@ -1441,6 +1446,7 @@ Module SolveMod
             MHi = 2 * MHi
             i += 1
         Loop
+        If DropAt(MHi) < DP Then Return Double.PositiveInfinity
         For i = 1 To 200
             Dim MMid As Double = (MLo + MHi) / 2
             If DropAt(MMid) < DP Then MLo = MMid Else MHi = MMid
@@ -1858,7 +1864,8 @@ Module SolveMod
         Dim dP() As Double
         Dim dmA, dmB, h, Ff, Scale, MaxRelDP, MaxRelRes, RelTolP, RelTolF, Relax As Double
         Dim NodeThru() As Double
-        Dim MaxRelDPNode, MaxRelResNode As Integer
+        Dim MaxRelDPNode, MaxRelResNode, MaxAbsDPNode, MaxAbsDMPipe, MaxRelDMPipe As Integer
+        Dim MaxAbsDM, MaxRelDM As Double
         Dim StateChanged As Boolean
         Dim AbsTolP, AbsTolF, AbsTolH, RelTolT, FlowRelax, MaxAbsDP, MaxAbsRes, MaxAbsDT, MaxRelDT As Double
         Dim FlowVol As Boolean
@@ -1914,9 +1921,15 @@ Module SolveMod
             Call UpdateTeeLosses()
             StaticChange = UpdateStaticPressures()
             Dim Flow(NumElems) As Double
+            MaxAbsDM = 0 : MaxRelDM = 0 : MaxAbsDMPipe = 0 : MaxRelDMPipe = 0
             For e = 1 To NumElems
                 Flow(e) = ElementFlow(e, NodeP(ElemFrom(e)), NodeP(ElemTo(e)), ElemFf(e))
-                ElemMdot(e) += FlowRelax * (Flow(e) - ElemMdot(e))
+                Dim DM As Double = FlowRelax * (Flow(e) - ElemMdot(e))
+                ElemMdot(e) += DM
+                'the history's largest change of a pipe's flow, and the largest relative to its new flow
+                Dim RelDM As Double = Math.Abs(DM) / Math.Max(Math.Abs(ElemMdot(e)), 0.0000000001)
+                If ElemKind(e) = 1 AndAlso Math.Abs(DM) > MaxAbsDM Then MaxAbsDM = Math.Abs(DM) : MaxAbsDMPipe = ElemObj(e)
+                If ElemKind(e) = 1 AndAlso RelDM > MaxRelDM Then MaxRelDM = RelDM : MaxRelDMPipe = ElemObj(e)
             Next e
             TBefore = CType(NodeT.Clone(), Double())
             Call BalanceEnergy()
@@ -1993,6 +2006,7 @@ Module SolveMod
             MaxRelDP = 0
             MaxRelDPNode = 0
             MaxAbsDP = 0
+            MaxAbsDPNode = 0
             If NumEqn > 0 Then
                 For i = 1 To NumEqn
                     dP(i) = -Res(i)
@@ -2050,7 +2064,10 @@ Module SolveMod
                             MaxRelDP = Math.Abs(Change) / NodeP(n)
                             MaxRelDPNode = n
                         End If
-                        MaxAbsDP = Math.Max(MaxAbsDP, Math.Abs(Change))
+                        If Math.Abs(Change) > MaxAbsDP Then
+                            MaxAbsDP = Math.Abs(Change)
+                            MaxAbsDPNode = n
+                        End If
                         NodeP(n) = Math.Min(Math.Max(NodeP(n) + Relax * Change, PLimLo), PLimHi)
                     End If
                 Next n
@@ -2059,8 +2076,8 @@ Module SolveMod
             MaxRelDP = Math.Max(MaxRelDP, StaticChange)
             SolverMaxRelPressureChange = MaxRelDP
             SolverMaxRelFlowImbalance = MaxRelRes
-            Call AddHistory("P", Iter, MaxRelDP, MaxRelDPNode)
-            Call AddHistory("F", Iter, MaxRelRes, MaxRelResNode)
+            Call AddHistory("P", Iter, MaxAbsDP, MaxRelDP, MaxAbsDPNode, MaxRelDPNode)
+            Call AddHistory("F", Iter, MaxAbsDM, MaxRelDM, MaxAbsDMPipe, MaxRelDMPipe)
 
             If ShowProgress Then
                 FORMIterate.ShowIteration(Iter, MaxIter, MaxRelDP, RelTolP, MaxRelRes, RelTolF)
@@ -2321,7 +2338,13 @@ Module SolveMod
         Return True
     End Function
 
-    Private Sub AddHistory(ByVal HType As String, ByVal Iter As Integer, ByVal MaxRel As Double, ByVal Node As Integer)
+    ''' <summary>
+    ''' Adds a row of the iteration history: the largest absolute and relative change of the
+    ''' iteration, MaxAbs and MaxRel, of a pressure (HType "P", psi; AbsAt and RelAt their nodes)
+    ''' or of a pipe's flow ("F", lbm/sec; AbsAt and RelAt their pipes), each named by the
+    ''' number of its junction or pipe (none when 0).
+    ''' </summary>
+    Private Sub AddHistory(ByVal HType As String, ByVal Iter As Integer, ByVal MaxAbs As Double, ByVal MaxRel As Double, ByVal AbsAt As Integer, ByVal RelAt As Integer)
         If SolutionData.KeepHistory = 0 And HistoryNumber >= 1000 Then Exit Sub
         HistoryNumber += 1
         If HistoryNumber > History.GetUpperBound(0) Then ReDim Preserve History(HistoryNumber + 100)
@@ -2332,11 +2355,14 @@ Module SolveMod
             .P_Local = 0
             .TH_Total = Iter
             .TH_Local = 0
-            .MaxResAbs = MaxRel
+            .MaxResAbs = MaxAbs
             .MaxResRel = MaxRel
-            If Node > 0 Then
-                .MaxJctAbs = JctObj(NodeJct(Node)).Number
-                .MaxJctRel = .MaxJctAbs
+            If HType = "F" Then
+                If AbsAt > 0 Then .MaxPipeAbs = PipeObj(AbsAt).Number
+                If RelAt > 0 Then .MaxPipeRel = PipeObj(RelAt).Number
+            Else
+                If AbsAt > 0 Then .MaxJctAbs = JctObj(NodeJct(AbsAt)).Number
+                If RelAt > 0 Then .MaxJctRel = JctObj(NodeJct(RelAt)).Number
             End If
         End With
     End Sub
