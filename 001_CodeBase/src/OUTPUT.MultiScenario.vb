@@ -71,13 +71,27 @@ Partial Module OUTPUT
         MSLivePipeResults = SolveMod.PipeResults
         MSLiveJctResults = SolveMod.JctResults
         MSLivePipeObj = PipeObj : MSLiveJctObj = JctObj : MSLiveSystemData = SystemData : MSLiveFluid = SolveMod.FluidModelState()
-        SolveMod.PipeResults = Scen.PipeResultsArchive
-        SolveMod.JctResults = Scen.JctResultsArchive
-        ' The readers go over the current model's indexes: those past the scenario's are empty.
-        PipeObj = Scen.PipeObjArchive : ReDim Preserve PipeObj(Math.Max(MaxPipeIndex, PipeObj.GetUpperBound(0)))
-        JctObj = Scen.JctObjArchive : ReDim Preserve JctObj(Math.Max(MaxJctIndex, JctObj.GetUpperBound(0)))
+        ' The readers go over the current model's indexes: each reads the scenario's object of its
+        ' number, with its results; one the scenario does not have is empty.
+        Dim Pipes(MaxPipeIndex) As CPipe, PipeRes(MaxPipeIndex) As SolveMod.PipeResultInfo
+        Dim Jcts(MaxJctIndex) As CJctCommon, JctRes(MaxJctIndex) As SolveMod.JctResultInfo
+        For i As Integer = 1 To MaxPipeIndex
+            Dim k As Integer = MSArchiveIndex(Scen, True, PipeObj(i).Number)
+            If k > 0 Then Pipes(i) = Scen.PipeObjArchive(k) : PipeRes(i) = Scen.PipeResultsArchive(k)
+        Next i
+        For i As Integer = 1 To MaxJctIndex
+            Dim k As Integer = MSArchiveIndex(Scen, False, JctObj(i).Number)
+            If k > 0 Then Jcts(i) = Scen.JctObjArchive(k) : JctRes(i) = Scen.JctResultsArchive(k)
+        Next i
+        PipeObj = Pipes : JctObj = Jcts : SolveMod.PipeResults = PipeRes : SolveMod.JctResults = JctRes
         SystemData = Scen.SystemDataArchive : SolveMod.SetFluidModelState(Scen.FluidArchive)
     End Sub
+
+    ''' <summary>The index in the kept pipes (IsPipe) or junctions of scenario Scen's run of the one numbered Number, 0 when it has none.</summary>
+    Private Function MSArchiveIndex(ByVal Scen As CScenario, ByVal IsPipe As Boolean, ByVal Number As Integer) As Integer
+        If IsPipe Then Return Math.Max(0, Array.FindIndex(Scen.PipeObjArchive, 1, Scen.PipeResultsArchive.GetUpperBound(0), Function(p) p IsNot Nothing AndAlso p.Number = Number))
+        Return Math.Max(0, Array.FindIndex(Scen.JctObjArchive, 1, Scen.JctResultsArchive.GetUpperBound(0), Function(j) j IsNot Nothing AndAlso j.Number = Number))
+    End Function
 
     ''' <summary>
     ''' The scenarios whose rows each object of the output tables gets, by output order (0 the
@@ -110,15 +124,19 @@ Partial Module OUTPUT
 
     ''' <summary>
     ''' With Selected Scenarios, the rows Objs(1..NumObjs) of a table become a row for each
-    ''' scenario of MSOutputRowScenarios for each object, in that order; RowOrder gets each row's
+    ''' scenario of MSOutputRowScenarios that has the object (pipes with IsPipe, else junctions: one
+    ''' of the same number in its run) for each object, in that order; RowOrder gets each row's
     ''' scenario (its output order, 0 the current). Otherwise the rows stay and RowOrder is 0.
     ''' </summary>
-    Public Sub ExpandMSOutputRows(ByRef NumObjs As Integer, ByRef Objs() As Integer, ByRef RowOrder() As Integer)
+    Public Sub ExpandMSOutputRows(ByRef NumObjs As Integer, ByRef Objs() As Integer, ByRef RowOrder() As Integer, Optional ByVal IsPipe As Boolean = False)
         Dim Orders() As Integer = MSOutputRowScenarios()
         Dim NewObjs As New List(Of Integer) From {0}
         Dim NewOrder As New List(Of Integer) From {0}
         For i As Integer = 1 To NumObjs
+            Dim Number As Integer = If(IsPipe, PipeObj(Objs(i)).Number, JctObj(Objs(i)).Number)
             For Each o As Integer In Orders
+                Dim Scen As CScenario = If(o > 0 AndAlso ScenarioMgr.MSOutputScenarioIndex(o) <> ScenarioMgr.CurrentNumber, MSOutputScenarioResults(o), Nothing)
+                If Scen IsNot Nothing AndAlso MSArchiveIndex(Scen, IsPipe, Number) = 0 Then Continue For
                 NewObjs.Add(Objs(i))
                 NewOrder.Add(o)
             Next o

@@ -153,7 +153,7 @@ Partial Module SolveMod
         NumObjs = Objs.GetUpperBound(0)
         ' With Selected Scenarios, a row for each scenario shown of each object (RowOrder).
         Dim RowOrder() As Integer = Nothing
-        Call ExpandMSOutputRows(NumObjs, Objs, RowOrder)
+        Call ExpandMSOutputRows(NumObjs, Objs, RowOrder, IsPipe)
         ' The display orders are 1-based: entry 0 holds no parameter.
         NumCols = If(IsPipe, OutputData.NumPipeParamsUsed, OutputData.NumJctParamsUsed)
         If Order Is Nothing Then NumCols = 0 Else NumCols = Math.Min(NumCols, Order.GetUpperBound(0))

@@ -178,11 +178,13 @@ Public Class WorkspaceScenarioTests
     End Sub
 
     ' The two-pressure model (its air read back as this program's own fluid) with a child of its
-    ' base scenario made by the scenario manager's Create Child; the manager is handed back. The
+    ' base scenario (AlsoInBase done in the base first) made by the scenario manager's Create Child;
+    ' the manager is handed back. The
     ' test's air has none of the database's property data: each of the Loads scenarios loaded (the
     ' new child first) asks, and the model's fluid is kept.
-    Private Shared Function ModelWithAChild(ByVal Name As String, ByVal Loads As Integer) As ScenarioMgrControl
+    Private Shared Function ModelWithAChild(ByVal Name As String, ByVal Loads As Integer, Optional ByVal AlsoInBase As Action = Nothing) As ScenarioMgrControl
         BuildTwoPressureModel()
+        If AlsoInBase IsNot Nothing Then AlsoInBase()
         SystemData.ProjectFluid(1).FluidType = FluidTypeEnum.FluidTypeArrowSingle
         Dim Manager As ScenarioMgrControl = FORMMDI.ScenarioMgrControl1
         Manager.TVW_Scenarios.SelectedNode = Manager.TVW_Scenarios.Nodes(0)
@@ -295,6 +297,43 @@ Public Class WorkspaceScenarioTests
         Assert.Equal({1000.0, 2000.0}, {CDbl(Pipes.TextMatrix(1, Length)), CDbl(Pipes.TextMatrix(2, Length))})
         Assert.InRange(CDbl(Pipes.TextMatrix(1, Flow)), 0.00044005 * 0.995, 0.00044005 * 1.005)
         Assert.InRange(CDbl(Pipes.TextMatrix(2, Flow)), 0.00022002 * 0.995, 0.00022002 * 1.005)
+    End Sub
+
+    ' The base with a copy pasted beside its pipe (P2, 2000 ft, J3 to J4) and its child NoP1, which
+    ' deletes J1, P1 and J2 (its P2 comes first in its lists), each run, the base current, both
+    ' selected: P1 has the base's row alone and P2 a row for each with P2's flow. Hand (laminar
+    ' isothermal air, as above): 4.4005E-4 lbm/s at 1000 ft, half at 2000 ft.
+    <Fact>
+    Public Sub SelectedScenariosRowsAreTheObjectOfTheSameNumber()
+        OutputData.Digits = 8
+        Dim Manager As ScenarioMgrControl = ModelWithAChild("NoP1", 1, Sub()
+                                                                         FORMMDI.MNU_EditSelectAll()
+                                                                         FORMMDI.MNU_EditCopy()
+                                                                         FORMMDI.MNU_EditPaste(WORKMOD.ProcessClipStrOffsetEnum.AvailableSpace)
+                                                                         Dialogs.Answer(Of PipeForm)(Sub(f)
+                                                                                                         f.TXT_Length.Text = "2000"
+                                                                                                         f.BTN_OK.PerformClick()
+                                                                                                     End Sub)
+                                                                         FORMWorkspace.WorkspacePipeIndex = 2
+                                                                         OpenSpecWindow()
+                                                                     End Sub)
+        For Each Tag As Integer In {0, 1, 2}
+            SelectObjectGraphics(If(Tag = 0, -1, JctIndexFromTag(Tag)))
+            FORMMDI.MNU_EditDelete()
+        Next
+        FORMMDI.MNU_AnalysisRun()
+        Manager.TVW_Scenarios.SelectedNode = Manager.TVW_Scenarios.Nodes(0)
+        KeepTheModelsFluid()
+        Manager.LoadSelectedScenario(Manager.TVW_Scenarios, True)
+        FORMMDI.MNU_AnalysisRun()
+        ShowSelectedScenarios({"Base Scenario", "NoP1"})
+        Dim Pipes As RENVEVIAGrid = FORMOutput.GRD_PipeOutput
+        Assert.Equal({"1 Base Scenario", "2 Base Scenario", "2 NoP1"}, Enumerable.Range(1, Pipes.Rows - 1).Select(Function(r) Pipes.TextMatrix(r, 0)))
+        Dim Flow As Integer = Enumerable.Range(1, Pipes.Cols - 1).First(Function(c) Pipes.TextMatrix(0, c).StartsWith("Mass Flow Rate"))
+        Assert.InRange(CDbl(Pipes.TextMatrix(1, Flow)), 0.00044005 * 0.995, 0.00044005 * 1.005)
+        For r As Integer = 2 To 3
+            Assert.InRange(CDbl(Pipes.TextMatrix(r, Flow)), 0.00022002 * 0.995, 0.00022002 * 1.005)
+        Next
     End Sub
 
     ' Display Current Scenario "Both" (LowP current): LowP first and in its place; Output Control
