@@ -689,16 +689,16 @@ Partial Friend Class CScenarioManager
             ' file exists.
             If FORMMDI.AnalysisType = analysisTypeEnum.analysisTypeSteady Then
                 If GeneralDebugFlag = gendebugEnum.gendebugStatup Then
-                    WriteDebugLineToFile("Calling UnarchiveOutput steady", 0, "", 1, 0, False)
+                    WriteDebugLineToFile("Calling DisplayArchiveData steady", 0, "", 1, 0, False)
                 End If
 
-                Call UnarchiveOutput(1, False)
+                DisplayArchiveData()
             ElseIf FileExists(mvarScenario(ScenarioIndexNum).TransientOutputFileNameFullPath) Then
                 If GeneralDebugFlag = gendebugEnum.gendebugStatup Then
-                    WriteDebugLineToFile("Calling UnarchiveOutput transient", 0, "", 1, 0, False)
+                    WriteDebugLineToFile("Calling DisplayArchiveData transient", 0, "", 1, 0, False)
                 End If
 
-                Call UnarchiveOutput(1, False)
+                DisplayArchiveData()
             End If
 
             ProcessingUnarchive = False
@@ -786,6 +786,16 @@ ErrorHandler:
         End If
         SetScenario = ErrorMessage
     End Function
+    ''' <summary>
+    ''' Puts the current scenario's kept output back (UnarchiveOutput) and, when it holds the
+    ''' solver's results of the scenario's run, shows them in the output window as after that run.
+    ''' </summary>
+    Private Sub DisplayArchiveData()
+        Call UnarchiveOutput(1, False)
+        If Not DoesCurrentHaveDataAvailable() OrElse ActiveScenario.PipeResultsArchive Is Nothing Then Exit Sub
+        OutputData.IsThereOutput = True
+        ViewResults(True, False, True, -1)
+    End Sub
     '---------------------------------------------------------------------------------------------------
     Friend Sub ClearAllScenarios()
         '---------------------------------------------------------------------------------------------------

@@ -179,9 +179,8 @@ Public Class WorkspaceScenarioTests
 
     ' The two-pressure model (its air read back as this program's own fluid) with a child of its
     ' base scenario (AlsoInBase done in the base first) made by the scenario manager's Create Child;
-    ' the manager is handed back. The
-    ' test's air has none of the database's property data: each of the Loads scenarios loaded (the
-    ' new child first) asks, and the model's fluid is kept.
+    ' the manager is handed back. The test's air has none of the database's property data: each of
+    ' the Loads scenarios loaded (the new child first) asks, and the model's fluid is kept.
     Private Shared Function ModelWithAChild(ByVal Name As String, ByVal Loads As Integer, Optional ByVal AlsoInBase As Action = Nothing) As ScenarioMgrControl
         BuildTwoPressureModel()
         If AlsoInBase IsNot Nothing Then AlsoInBase()
@@ -334,6 +333,41 @@ Public Class WorkspaceScenarioTests
         For r As Integer = 2 To 3
             Assert.InRange(CDbl(Pipes.TextMatrix(r, Flow)), 0.00022002 * 0.995, 0.00022002 * 1.005)
         Next
+    End Sub
+
+    ' HighP (J1 14.85 psia) run, then the base (never run) and HighP made current again in the
+    ' scenario manager: the output window shows HighP's kept results, the hand flow 6.6255E-4
+    ' lbm/s (as above), and none for the base; once P1's length is changed in HighP's pipe window,
+    ' HighP made current again shows none.
+    <Fact>
+    Public Sub ScenarioMadeCurrentAgainShowsItsKeptResults()
+        OutputData.Digits = 8
+        Dim Manager As ScenarioMgrControl = ModelWithAChild("HighP", 1)
+        Dim Tree As TreeView = Manager.TVW_Scenarios
+        Dim Pipes As RENVEVIAGrid = FORMOutput.GRD_PipeOutput
+        JctObj(JctIndexFromTag(1)).JPresKnown.Pressure = 14.85!
+        FORMMDI.MNU_AnalysisRun()
+        For Each Changed As Boolean In {False, True}
+            For Each Node As TreeNode In {Tree.Nodes(0), Tree.Nodes(0).Nodes(0)}
+                Tree.SelectedNode = Node
+                KeepTheModelsFluid()
+                Manager.LoadSelectedScenario(Tree, True)
+                If Node Is Tree.Nodes(0) Then Assert.Equal(1, Pipes.Rows)
+            Next
+            If Changed Then Exit For
+            Assert.Equal("1", Pipes.TextMatrix(1, 0))
+            Dim Flow As Integer = Enumerable.Range(1, Pipes.Cols - 1).First(Function(c) Pipes.TextMatrix(0, c).StartsWith("Mass Flow Rate"))
+            Assert.InRange(CDbl(Pipes.TextMatrix(1, Flow)), 0.00066255 * 0.995, 0.00066255 * 1.005)
+            Dialogs.Answer(Of PipeForm)(Sub(f)
+                                            f.TXT_Length.Text = "2000"
+                                            Dialogs.Answer(Of GeneralOptionsForm)(Sub(g) g.BTN_OK.PerformClick())
+                                            f.BTN_OK.PerformClick()
+                                        End Sub)
+            FORMWorkspace.WorkspacePipeIndex = 1
+            OpenSpecWindow()
+        Next
+        Assert.Equal(1, Pipes.Rows)
+        Assert.Empty(Dialogs.Messages)
     End Sub
 
     ' Display Current Scenario "Both" (LowP current): LowP first and in its place; Output Control
