@@ -178,11 +178,12 @@ Public Class WorkspaceScenarioTests
     End Sub
 
     ' The two-pressure model (its air read back as this program's own fluid) with a child of its
-    ' base scenario made by the scenario manager's Create Child; the manager is handed back. The
-    ' test's air has none of the database's property data: each of the Loads scenarios loaded (the
-    ' new child first) asks, and the model's fluid is kept.
-    Private Shared Function ModelWithAChild(ByVal Name As String, ByVal Loads As Integer) As ScenarioMgrControl
+    ' base scenario (AlsoInBase done in the base first) made by the scenario manager's Create Child;
+    ' the manager is handed back. The test's air has none of the database's property data: each of
+    ' the Loads scenarios loaded (the new child first) asks, and the model's fluid is kept.
+    Private Shared Function ModelWithAChild(ByVal Name As String, ByVal Loads As Integer, Optional ByVal AlsoInBase As Action = Nothing) As ScenarioMgrControl
         BuildTwoPressureModel()
+        If AlsoInBase IsNot Nothing Then AlsoInBase()
         SystemData.ProjectFluid(1).FluidType = FluidTypeEnum.FluidTypeArrowSingle
         Dim Manager As ScenarioMgrControl = FORMMDI.ScenarioMgrControl1
         Manager.TVW_Scenarios.SelectedNode = Manager.TVW_Scenarios.Nodes(0)
@@ -295,6 +296,78 @@ Public Class WorkspaceScenarioTests
         Assert.Equal({1000.0, 2000.0}, {CDbl(Pipes.TextMatrix(1, Length)), CDbl(Pipes.TextMatrix(2, Length))})
         Assert.InRange(CDbl(Pipes.TextMatrix(1, Flow)), 0.00044005 * 0.995, 0.00044005 * 1.005)
         Assert.InRange(CDbl(Pipes.TextMatrix(2, Flow)), 0.00022002 * 0.995, 0.00022002 * 1.005)
+    End Sub
+
+    ' The base with a copy pasted beside its pipe (P2, 2000 ft, J3 to J4) and its child NoP1, which
+    ' deletes J1, P1 and J2 (its P2 comes first in its lists), each run, the base current, both
+    ' selected: P1 has the base's row alone and P2 a row for each with P2's flow. Hand (laminar
+    ' isothermal air, as above): 4.4005E-4 lbm/s at 1000 ft, half at 2000 ft.
+    <Fact>
+    Public Sub SelectedScenariosRowsAreTheObjectOfTheSameNumber()
+        OutputData.Digits = 8
+        Dim Manager As ScenarioMgrControl = ModelWithAChild("NoP1", 1, Sub()
+                                                                         FORMMDI.MNU_EditSelectAll()
+                                                                         FORMMDI.MNU_EditCopy()
+                                                                         FORMMDI.MNU_EditPaste(WORKMOD.ProcessClipStrOffsetEnum.AvailableSpace)
+                                                                         Dialogs.Answer(Of PipeForm)(Sub(f)
+                                                                                                         f.TXT_Length.Text = "2000"
+                                                                                                         f.BTN_OK.PerformClick()
+                                                                                                     End Sub)
+                                                                         FORMWorkspace.WorkspacePipeIndex = 2
+                                                                         OpenSpecWindow()
+                                                                     End Sub)
+        For Each Tag As Integer In {0, 1, 2}
+            SelectObjectGraphics(If(Tag = 0, -1, JctIndexFromTag(Tag)))
+            FORMMDI.MNU_EditDelete()
+        Next
+        FORMMDI.MNU_AnalysisRun()
+        Manager.TVW_Scenarios.SelectedNode = Manager.TVW_Scenarios.Nodes(0)
+        KeepTheModelsFluid()
+        Manager.LoadSelectedScenario(Manager.TVW_Scenarios, True)
+        FORMMDI.MNU_AnalysisRun()
+        ShowSelectedScenarios({"Base Scenario", "NoP1"})
+        Dim Pipes As RENVEVIAGrid = FORMOutput.GRD_PipeOutput
+        Assert.Equal({"1 Base Scenario", "2 Base Scenario", "2 NoP1"}, Enumerable.Range(1, Pipes.Rows - 1).Select(Function(r) Pipes.TextMatrix(r, 0)))
+        Dim Flow As Integer = Enumerable.Range(1, Pipes.Cols - 1).First(Function(c) Pipes.TextMatrix(0, c).StartsWith("Mass Flow Rate"))
+        Assert.InRange(CDbl(Pipes.TextMatrix(1, Flow)), 0.00044005 * 0.995, 0.00044005 * 1.005)
+        For r As Integer = 2 To 3
+            Assert.InRange(CDbl(Pipes.TextMatrix(r, Flow)), 0.00022002 * 0.995, 0.00022002 * 1.005)
+        Next
+    End Sub
+
+    ' HighP (J1 14.85 psia) run, then the base (never run) and HighP made current again in the
+    ' scenario manager: the output window shows HighP's kept results, the hand flow 6.6255E-4
+    ' lbm/s (as above), and none for the base; once P1's length is changed in HighP's pipe window,
+    ' HighP made current again shows none.
+    <Fact>
+    Public Sub ScenarioMadeCurrentAgainShowsItsKeptResults()
+        OutputData.Digits = 8
+        Dim Manager As ScenarioMgrControl = ModelWithAChild("HighP", 1)
+        Dim Tree As TreeView = Manager.TVW_Scenarios
+        Dim Pipes As RENVEVIAGrid = FORMOutput.GRD_PipeOutput
+        JctObj(JctIndexFromTag(1)).JPresKnown.Pressure = 14.85!
+        FORMMDI.MNU_AnalysisRun()
+        For Each Changed As Boolean In {False, True}
+            For Each Node As TreeNode In {Tree.Nodes(0), Tree.Nodes(0).Nodes(0)}
+                Tree.SelectedNode = Node
+                KeepTheModelsFluid()
+                Manager.LoadSelectedScenario(Tree, True)
+                If Node Is Tree.Nodes(0) Then Assert.Equal(1, Pipes.Rows)
+            Next
+            If Changed Then Exit For
+            Assert.Equal("1", Pipes.TextMatrix(1, 0))
+            Dim Flow As Integer = Enumerable.Range(1, Pipes.Cols - 1).First(Function(c) Pipes.TextMatrix(0, c).StartsWith("Mass Flow Rate"))
+            Assert.InRange(CDbl(Pipes.TextMatrix(1, Flow)), 0.00066255 * 0.995, 0.00066255 * 1.005)
+            Dialogs.Answer(Of PipeForm)(Sub(f)
+                                            f.TXT_Length.Text = "2000"
+                                            Dialogs.Answer(Of GeneralOptionsForm)(Sub(g) g.BTN_OK.PerformClick())
+                                            f.BTN_OK.PerformClick()
+                                        End Sub)
+            FORMWorkspace.WorkspacePipeIndex = 1
+            OpenSpecWindow()
+        Next
+        Assert.Equal(1, Pipes.Rows)
+        Assert.Empty(Dialogs.Messages)
     End Sub
 
     ' Display Current Scenario "Both" (LowP current): LowP first and in its place; Output Control
