@@ -31,6 +31,8 @@ Partial Module SolveMod
         kMass
         kEnergy
         kConductivity
+        kSpecificHeat
+        kTime
     End Enum
 
     ''' <summary>
@@ -86,6 +88,10 @@ Partial Module SolveMod
                 Return Value * Convert_To_kW_hr("Btu") / Convert_To_kW_hr(Units)
             Case ValueKindEnum.kConductivity
                 F = Convert_To_Btu_p_hr_ft_R(Units)
+            Case ValueKindEnum.kSpecificHeat
+                F = Convert_To_Btu_p_lbm_R(Units)
+            Case ValueKindEnum.kTime
+                F = Convert_To_seconds(Units)
             Case Else
                 Return Value
         End Select
@@ -153,7 +159,7 @@ Partial Module SolveMod
                 Case PipeOutputParameters.OUT_PIPE_RHO_O_OUT : Kind = ValueKindEnum.kDensity : Return FluidDensity(.PStag2, .TStag2)
                 Case PipeOutputParameters.OUT_PIPE_RHO_O_AVG : Kind = ValueKindEnum.kDensity : Return FluidDensity((.PStag1 + .PStag2) / 2, .TStag1)
                 Case PipeOutputParameters.OUT_PIPE_MU_IN, PipeOutputParameters.OUT_PIPE_MU_OUT, PipeOutputParameters.OUT_PIPE_MU_AVG : Kind = ValueKindEnum.kViscosity : Return .Mu
-                Case PipeOutputParameters.OUT_PIPE_CP_IN, PipeOutputParameters.OUT_PIPE_CP_OUT, PipeOutputParameters.OUT_PIPE_CP_AVG : Return Cp
+                Case PipeOutputParameters.OUT_PIPE_CP_IN, PipeOutputParameters.OUT_PIPE_CP_OUT, PipeOutputParameters.OUT_PIPE_CP_AVG : Kind = ValueKindEnum.kSpecificHeat : Return Cp
                 Case PipeOutputParameters.OUT_PIPE_A_IN : Kind = ValueKindEnum.kVelocity : Return .Sonic1
                 Case PipeOutputParameters.OUT_PIPE_A_OUT : Kind = ValueKindEnum.kVelocity : Return .Sonic2
                 Case PipeOutputParameters.OUT_PIPE_A_AVG : Kind = ValueKindEnum.kVelocity : Return (.Sonic1 + .Sonic2) / 2
@@ -177,7 +183,7 @@ Partial Module SolveMod
                 Case PipeOutputParameters.OUT_PIPE_D : Kind = ValueKindEnum.kLength : Return PipeObj(p).IDFeet(diaChangeEnum.diaSolver)
                 Case PipeOutputParameters.OUT_PIPE_AREA : Kind = ValueKindEnum.kArea : Return PipeObj(p).Area(diaChangeEnum.diaSolver)
                 Case PipeOutputParameters.OUT_PIPE_EPS : Kind = ValueKindEnum.kLength : Return PipeObj(p).eps(diaChangeEnum.diaSolver)
-                Case PipeOutputParameters.OUT_PIPE_RESIDENCE : Return SafeDiv(L, Math.Abs((.Vel1 + .Vel2) / 2))
+                Case PipeOutputParameters.OUT_PIPE_RESIDENCE : Kind = ValueKindEnum.kTime : Return SafeDiv(L, Math.Abs((.Vel1 + .Vel2) / 2))
                 Case PipeOutputParameters.OUT_PIPE_ELEV_IN : Kind = ValueKindEnum.kLength : Return z1
                 Case PipeOutputParameters.OUT_PIPE_ELEV_OUT : Kind = ValueKindEnum.kLength : Return z2
                 Case PipeOutputParameters.OUT_PIPE_PAMBIENT_IN : Kind = ValueKindEnum.kPressure : Return GetPAmbientAt(PressureAmbientLocationEnum.UseElevation, 0, 0, CSng(z1), 0)

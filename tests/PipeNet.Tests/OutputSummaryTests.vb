@@ -285,6 +285,32 @@ Public Class OutputSummaryTests
         Wb.Close(False)
     End Sub
 
+    ' The pipe table's cp In and Res. Time columns picked in the Output Control, then changed by a
+    ' double-click on their headings: kJ/kg-K and minutes convert the values (they kept Btu/lbm-R
+    ' and seconds under the new units). Hand: 0.2400 x 4.1868 = 1.005; 336.6388 / 60 = 5.611.
+    <Fact>
+    Public Sub SpecificHeatAndResidenceTimeColumnsChangeTheirUnits()
+        BuildTwoPressureModel()
+        Dialogs.Answer(Of OutputPreferenceForm)(Sub(f)
+                                                    PickColumns(f, "ot2", "Specific Heat Inlet", "Residence Time")
+                                                    f.BTN_OK.PerformClick()
+                                                End Sub)
+        FORMMDI.MNU_AnalysisOutput()
+        FORMMDI.MNU_AnalysisRun()
+        Dim Grid As RENVEVIAGrid = FORMOutput.GRD_PipeOutput
+        For Each Change As String() In {New String() {"cp In", "kJ/kg-K", "1.005"}, New String() {"Res. Time", "minutes", "5.611"}}
+            Dim Col As Integer = Enumerable.Range(1, Grid.Cols - 1).First(Function(c) Grid.TextMatrix(0, c).StartsWith(Change(0)))
+            Dialogs.Answer(Of UnitChangeForm)(Sub(f)
+                                                  f.LST_Units.SelectedIndex = f.LST_Units.FindStringExact(Change(1))
+                                                  f.BTN_OK.PerformClick()
+                                              End Sub)
+            Grid.MouseDownRow = 0 : Grid.MouseDownCol = Col
+            GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Grid, {EventArgs.Empty})
+            Assert.EndsWith("(" & Change(1) & ")", Grid.TextMatrix(0, Col))
+            Assert.Equal(Change(2), Grid.TextMatrix(1, Col))
+        Next
+    End Sub
+
     ' A double-click on the heading of the compressor summary's dP Stag. column (behind its results
     ' diagram column) opens the unit change, where kPa shows the chain model's 5 psid rise as
     ' 5 x 6.894757 = 34.474 kPa.
