@@ -22,7 +22,10 @@ Partial Module OUTPUT
     ''' Opens the results of the scenarios shown beside the current one: each scenario of the
     ''' output order (ScenarioMgr.MSOutputScenarioIndex) is marked with its error, no output when
     ''' no run kept its results (CScenario.PipeResultsArchive, set by each run's archive); the
-    ''' current scenario's are the solver's own.
+    ''' current scenario's are the solver's own. With a time step shown, another scenario's rows
+    ''' are read from its own transient output file: none is no output, and one whose steps,
+    ''' frequency, start or time step differ from the current run's (CheckMultiScenFile) is marked
+    ''' with that difference.
     ''' </summary>
     Public Sub OpenMSOutputFiles()
         Dim o As Integer
@@ -30,6 +33,15 @@ Partial Module OUTPUT
             For o = 1 To .NumMSOutputScenarios
                 If .MSOutputScenarioIndex(o) <> .CurrentNumber AndAlso MSOutputScenarioResults(o) Is Nothing Then
                     .MSOutputScenarioError(o) = MultiScenErrorEnum.multiscenerrorNoOutputFile
+                ElseIf .MSOutputScenarioIndex(o) <> .CurrentNumber AndAlso OutputTimeStep >= 0 Then
+                    TransOutFile.CloseFile(True)
+                    TransOutFile.OpenFile(False, .MSOutputScenarioIndex(o), True)
+                    If TransOutFile.FileIsOpen Then
+                        .MSOutputScenarioError(o) = TransOutFile.CheckMultiScenFile(TransientControl.TotalTimeSteps, TransientControl.Frequency, TransientControl.StartTimeSeconds, TransientControl.TimeStepSeconds)
+                    Else
+                        .MSOutputScenarioError(o) = MultiScenErrorEnum.multiscenerrorNoOutputFile
+                    End If
+                    TransOutFile.CloseFile(True)
                 Else
                     .MSOutputScenarioError(o) = MultiScenErrorEnum.multiscenerrorNone
                 End If
@@ -53,9 +65,10 @@ Partial Module OUTPUT
 
     ''' <summary>
     ''' Makes the solver's result readers read the results of the scenario at output order
-    ''' OrderIndex, with the pipes, junctions, system properties and fluid model of its run;
-    ''' 0, or the current scenario's order, the current scenario's own. Nothing is changed while
-    ''' another scenario's are read: each caller puts the current one's back (0) in a Finally.
+    ''' OrderIndex, with the pipes, junctions, system properties and fluid model of its run and,
+    ''' with a time step shown, its transient output file; 0, or the current scenario's order, the
+    ''' current scenario's own. Nothing is changed while another scenario's are read: each caller
+    ''' puts the current one's back (0) in a Finally.
     ''' </summary>
     Public Sub UseMSOutputScenario(ByVal OrderIndex As Integer)
         If MSLivePipeResults IsNot Nothing Then
@@ -64,6 +77,8 @@ Partial Module OUTPUT
             PipeObj = MSLivePipeObj : JctObj = MSLiveJctObj : SystemData = MSLiveSystemData : SolveMod.SetFluidModelState(MSLiveFluid)
             MSLivePipeResults = Nothing
             MSLiveJctResults = Nothing
+            ' The next reader opens the current scenario's file again.
+            If TransOutFile.ScenarioIndexForFile <> ScenarioMgr.CurrentNumber Then TransOutFile.CloseFile(True)
         End If
         If OrderIndex < 1 OrElse ScenarioMgr.MSOutputScenarioIndex(OrderIndex) = ScenarioMgr.CurrentNumber Then Exit Sub
         Dim Scen As CScenario = MSOutputScenarioResults(OrderIndex)
@@ -85,6 +100,7 @@ Partial Module OUTPUT
         Next i
         PipeObj = Pipes : JctObj = Jcts : SolveMod.PipeResults = PipeRes : SolveMod.JctResults = JctRes
         SystemData = Scen.SystemDataArchive : SolveMod.SetFluidModelState(Scen.FluidArchive)
+        If OutputTimeStep >= 0 Then TransOutFile.CloseFile(True) : TransOutFile.OpenFile(False, ScenarioMgr.MSOutputScenarioIndex(OrderIndex), True)
     End Sub
 
     ''' <summary>The index in the kept pipes (IsPipe) or junctions of scenario Scen's run of the one numbered Number, 0 when it has none.</summary>

@@ -421,7 +421,7 @@ Partial Module SolveMod
                     Case valvesumOutputEnum.valvesumMassFlowAcc : V = SummaryAccValue(j, ParamID) : Kind = ValueKindEnum.kMass
                     Case valvesumOutputEnum.valvesumOpenPct : V = ValveOpenPercent(j) : If V > GetSpecialOutputFlags(0, True) Then V = V / 100 : Kind = ValueKindEnum.kFraction
                 End Select
-                V = SummaryStepValue(TransObjTypeEnum.TransObjTypeValve, j, i, ParamID, TimeStep, V)
+                V = SummaryStepValue(TransObjTypeEnum.TransObjTypeValve, j, ParamID, TimeStep, V)
             End If
             If ConvertUnits And V > GetSpecialOutputFlags(0, True) Then V = ConvertFromSolver(V, Kind, Units)
             Values(i) = V
@@ -449,7 +449,7 @@ Partial Module SolveMod
                     Case tanksumOutputEnum.TanksumSurfaceElev : V = JctValue(j, JctOutputParameters.OUT_JCT_ELEV_IN, Kind)
                     Case tanksumOutputEnum.TanksumMassFlowAcc : V = SummaryAccValue(j, ParamID) : Kind = ValueKindEnum.kMass
                 End Select
-                V = SummaryStepValue(TransObjTypeEnum.TransObjTypeTank, j, i, ParamID, TimeStep, V)
+                V = SummaryStepValue(TransObjTypeEnum.TransObjTypeTank, j, ParamID, TimeStep, V)
             End If
             If ConvertUnits And V > GetSpecialOutputFlags(0, True) Then V = ConvertFromSolver(V, Kind, Units)
             Values(i) = V
@@ -491,7 +491,7 @@ Partial Module SolveMod
                     Case pumpsumOutputEnum.pumpsumMassFlowAcc : V = SummaryAccValue(j, ParamID) : Kind = ValueKindEnum.kMass
                     Case pumpsumOutputEnum.pumpsumOverallPowerAcc To pumpsumOutputEnum.pumpsumMotorPowerAcc : V = SummaryAccValue(j, ParamID) : Kind = ValueKindEnum.kEnergy
                 End Select
-                V = SummaryStepValue(TransObjTypeEnum.TransObjTypePump, j, i, ParamID, TimeStep, V)
+                V = SummaryStepValue(TransObjTypeEnum.TransObjTypePump, j, ParamID, TimeStep, V)
             End If
             If ConvertUnits And V > GetSpecialOutputFlags(0, True) Then V = ConvertFromSolver(V, Kind, Units)
             Values(i) = V
@@ -527,7 +527,7 @@ Partial Module SolveMod
                     Case hexsumOutputEnum.hexsumSecondFluidInTemp, hexsumOutputEnum.hexsumSecondFluidOutTemp : V = HexSecondStreamT(j, ParamID = hexsumOutputEnum.hexsumSecondFluidOutTemp) : Kind = ValueKindEnum.kTemperature
                     Case hexsumOutputEnum.hexsumLMTD : V = HexLMTD(j) : Kind = ValueKindEnum.kTempDiff
                 End Select
-                V = SummaryStepValue(TransObjTypeEnum.TransObjTypeHex, j, i, ParamID, TimeStep, V)
+                V = SummaryStepValue(TransObjTypeEnum.TransObjTypeHex, j, ParamID, TimeStep, V)
             End If
             If ConvertUnits And V > GetSpecialOutputFlags(0, True) Then V = ConvertFromSolver(V, Kind, Units)
             Values(i) = V

@@ -33,11 +33,12 @@ Public Class TransientTests
     End Function
 
     ''' <summary>
-    ''' The two-pressure model with the narrow pipe and the upstream pressure table, as the pressure
-    ''' junction window's transient tab stores it (time data in seconds, pressures in psia).
+    ''' The two-pressure model (built already with OnTwoPressureModel) with the narrow pipe and the
+    ''' upstream pressure table, as the pressure junction window's transient tab stores it (time
+    ''' data in seconds, pressures in psia).
     ''' </summary>
-    Private Shared Sub BuildFallingPressureModel()
-        BuildTwoPressureModel()
+    Private Shared Sub BuildFallingPressureModel(Optional ByVal OnTwoPressureModel As Boolean = False)
+        If Not OnTwoPressureModel Then BuildTwoPressureModel()
         PipeObj(1).ID = 0.01
         With JctObj(JctIndexFromTag(1)).JPresKnown
             .Pressure = 20
@@ -612,6 +613,68 @@ Public Class TransientTests
         For i As Integer = 0 To 4
             Assert.InRange(Flows(i + 1), Hand(i) * 0.999, Hand(i) * 1.001)
         Next
+    End Sub
+
+    ' The falling-pressure model (J1 20 psia at 0 s to 16 at 1 s, J2 14.7) with, beside pipe 1,
+    ' pipe 2 from J1 to compressor J3 (a fixed 2 psid rise set in its window) and pipe 3 (0.5 ft
+    ' across, no drop) on to J2; the child Back of this base, made in the scenario manager, J2 at
+    ' 15.7 psia in its window.
+    ' Each run as a time simulation, 0 to 1 s in steps of 0.5 s, Back current, both selected in the
+    ' Output Control, the output window's slider at 0.5 s (J1 18 psia). Hand (laminar isothermal,
+    ' C = 1.1510E-11 as above, lbf/ft2): pipe 1 C (P1^2 - P2^2), pipe 2 and the compressor C (P1^2 -
+    ' (P2 - 2 psid)^2): Base 2.5755E-5 and 3.8834E-5 lbm/s, Back 1.8499E-5 and 3.2533E-5. Back run
+    ' again in steps of 0.25 s: Base's 2 steps differ from its 4, and Base is left out and named.
+    <Fact>
+    Public Sub SelectedScenariosAfterTimeSimulationsShowEachScenariosOwnStep()
+        OutputData.Digits = 8
+        WorkspaceScenarioTests.ModelWithAChild("Back", 1, Sub()
+                                                              BuildFallingPressureModel(True)
+                                                              Assert.Equal("", New AFTAPI.AFTAPIService().AFTAPIAddJctByCoords(JunctionTypeEnum.PUMP, 3, 250, 300))
+                                                              AddNarrowPipe(2, 1, 3, 1000)
+                                                              AddNarrowPipe(3, 3, 2, 10)
+                                                              PipeObj(PipeIndexFromTag(3)).ID = 0.5
+                                                              SolverTests.SetInWindow(Of PumpForm)(JctIndexFromTag(3), Sub(f)
+                                                                                                                           f.OPT_Type_PressureRiseFixed.Checked = True
+                                                                                                                           f.TXT_AssignedFlowPressure.Text = "2"
+                                                                                                                           Change_ComboBox_ListIndex(f.CMB_FlowPressureUnits, "psid", False, False, False)
+                                                                                                                           f.BTN_OK.PerformClick()
+                                                                                                                       End Sub)
+                                                              RunInStepsOf("0.5", AddressOf FORMMDI.MNU_AnalysisTime)
+                                                          End Sub)
+        SolverTests.SetInWindow(Of PressureJctForm)(JctIndexFromTag(2), Sub(f)
+                                                                            f.TXT_Pressure.Text = "15.7"
+                                                                            f.BTN_OK.PerformClick()
+                                                                        End Sub)
+        FORMMDI.MNU_AnalysisRun()
+        WorkspaceScenarioTests.ShowSelectedScenarios({"Base Scenario", "Back"})
+        FORMOutput.SLD_TimeStep.Value = 1
+
+        Dim Pipes As RENVEVIAGrid = FORMOutput.GRD_PipeOutput
+        Dim Pumps As RENVEVIAGrid = FORMOutput.GRDLST_Summary(OutputForm.summarygridEnum.summarygridPump)
+        Dim Flow = Function(Grid As RENVEVIAGrid, r As Integer) CDbl(Grid.TextMatrix(r, Enumerable.Range(1, Grid.Cols - 1).First(Function(c) Grid.TextMatrix(0, c).StartsWith("Mass Flow"))))
+        Assert.Equal({"3 Base Scenario", "3 Back"}, {Pumps.TextMatrix(1, 0), Pumps.TextMatrix(2, 0)})
+        Dim Hand() As Double = {0.000025755, 0.000018499, 0.000038834, 0.000032533}
+        For r As Integer = 1 To 4
+            Assert.Equal(If(r Mod 2 = 1, "Base Scenario", "Back"), Pipes.TextMatrix(r, 0).Substring(2))
+            Assert.InRange(Flow(Pipes, r), Hand(r - 1) * 0.99, Hand(r - 1) * 1.01)
+            If r > 2 Then Assert.InRange(Flow(Pumps, r - 2), Hand(r - 1) * 0.99, Hand(r - 1) * 1.01)
+        Next
+
+        RunInStepsOf("0.25", AddressOf FORMMDI.MNU_AnalysisTransientControl)
+        Assert.Equal({"1 Back", "2 Back", "3 Back"}, Enumerable.Range(1, Pipes.Rows - 1).Select(Function(r) Pipes.TextMatrix(r, 0)))
+        Assert.Contains("Scenario Base Scenario is not shown: its number of time steps differs", FORMOutput.LST_GeneralOutput.Items.Cast(Of Object).Select(Function(i) i.ToString()))
+        Assert.Empty(Dialogs.Messages)
+    End Sub
+
+    ''' <summary>Steps of TimeStep seconds to 1 s set in the Transient Control window that Menu opens, then Analysis, Run.</summary>
+    Private Shared Sub RunInStepsOf(ByVal TimeStep As String, ByVal Menu As Action)
+        Dialogs.Answer(Of TransientControlForm)(Sub(f)
+                                                    f.TXT_StopTime.Text = "1"
+                                                    f.TXT_TimeStep.Text = TimeStep
+                                                    f.BTN_OK.PerformClick()
+                                                End Sub)
+        Menu()
+        FORMMDI.MNU_AnalysisRun()
     End Sub
 
 End Class

@@ -181,7 +181,7 @@ Public Class WorkspaceScenarioTests
     ' base scenario (AlsoInBase done in the base first) made by the scenario manager's Create Child;
     ' the manager is handed back. The test's air has none of the database's property data: each of
     ' the Loads scenarios loaded (the new child first) asks, and the model's fluid is kept.
-    Private Shared Function ModelWithAChild(ByVal Name As String, ByVal Loads As Integer, Optional ByVal AlsoInBase As Action = Nothing) As ScenarioMgrControl
+    Friend Shared Function ModelWithAChild(ByVal Name As String, ByVal Loads As Integer, Optional ByVal AlsoInBase As Action = Nothing) As ScenarioMgrControl
         BuildTwoPressureModel()
         If AlsoInBase IsNot Nothing Then AlsoInBase()
         SystemData.ProjectFluid(1).FluidType = FluidTypeEnum.FluidTypeArrowSingle
@@ -221,7 +221,7 @@ Public Class WorkspaceScenarioTests
 
     ' Output Control: the pipe parameters PipeParams added; Multi-Scenario: Selected Scenarios,
     ' the scenarios ticked in Select Scenarios (Names), OK; then Analysis, Output.
-    Private Shared Sub ShowSelectedScenarios(ByVal Names() As String, ByVal ParamArray PipeParams() As String)
+    Friend Shared Sub ShowSelectedScenarios(ByVal Names() As String, ByVal ParamArray PipeParams() As String)
         Dialogs.Answer(Of OutputPreferenceForm)(Sub(f)
                                                     If PipeParams.Length > 0 Then GraphOutputTests.AddOutputParams(f, "ot2", PipeParams)
                                                     Dialogs.Answer(Of SelectScenario_Form)(Sub(s)
