@@ -86,6 +86,19 @@ Partial Public Class MDI_Form
     Friend WithEvents Renumberer As WrkspaceRenumberUC
     Friend WithEvents WorkspaceLayers As Workspace_Layers_UC
 
+    ''' <summary>
+    ''' 512 bytes without references, which Mono lays out after all of the form's references. The
+    ''' form (over 10 KB) is a large object, and Mono 6.8's minor collection checks its 512-byte
+    ''' cards stepping from its first byte, so the card with its last bytes goes unchecked whenever
+    ''' the form starts late in a card: a new object stored into a field there alone (the status
+    ''' text, a side panel control) was moved and the field left pointing at freed memory.
+    ''' </summary>
+    Private EndWithoutReferences As NoReferences
+    <Runtime.InteropServices.StructLayout(Runtime.InteropServices.LayoutKind.Sequential, Size:=512)>
+    Private Structure NoReferences
+        Dim Unused As Byte
+    End Structure
+
 #End Region
 
 #Region "Default property"
