@@ -103,7 +103,7 @@ Partial Friend Class CJctControlValve
         CompareDataString(ActionType, OutputString, String1, String2, DataSource, JctTypeDataSource, CompareResult, ParentCompareResult, KeepField)
         If ActionType = 4 And DataSource = datasourceEnum.datasourceScenario Then SetDataOrigin(Slot, ScenarioName)
         EntryNumber = 1
-        CompareVariableDataString(ActionType, 1, EntryNumber, FieldsPerEntry, OutputString, ScenarioLastEntry, IPos, ScenarioString, ParentLastEntry, ParentPos, ParentString, SepType, JctTypeDataSource, ScenarioName, 0, KeepField <> 0, -999)
+        CompareVariableDataString(ActionType, 1, EntryNumber, FieldsPerEntry, OutputString, ScenarioLastEntry, IPos, ScenarioString, ParentLastEntry, ParentPos, ParentString, SepType, JctTypeDataSource, ScenarioName, KeepField, False, -999)
     End Sub
 
 End Class

@@ -113,9 +113,11 @@ Partial Module CommonStrings
     ' ObjectKind tells whose string it is (1 junction, 2 pipe, 6 raw data, 30 database). Both
     ' strings are read from ScenarioPos and ParentPos on, and the pointers are left after the
     ' entries. Fields in the same place are compared with CompareDataString; parent fields past
-    ' the scenario's are read only to keep ParentPos in step. NoPairing (counts that differ)
-    ' copies the scenario entries as they are. EntryNumber counts the entries handled.
-    Friend Sub CompareVariableDataString(ByVal ActionType As Integer, ByVal ObjectKind As Integer, ByRef EntryNumber As Integer, ByVal FieldsPerEntry As Integer, ByRef DataString As String, ByVal ScenarioCount As Integer, ByRef ScenarioPos As Integer, ByVal ScenarioString As String, ByVal ParentCount As Integer, ByRef ParentPos As Integer, ByVal ParentString As String, ByVal SepType As Integer, ByRef DataOrigin As datasourceEnum, ByVal ScenarioName As String, ByVal KeepField As Integer, ByVal NoPairing As Boolean, ByVal ParentFieldsPerEntry As Integer)
+    ' the scenario's are read only to keep ParentPos in step. CounterZeroed: the caller wrote the
+    ' counter as 0 in place of the scenario's count (a part switched off); a merged string
+    ' (ActionType 1 and 4) then takes none of the entries, a reduced one copies the scenario
+    ' entries as they are. EntryNumber counts the entries handled.
+    Friend Sub CompareVariableDataString(ByVal ActionType As Integer, ByVal ObjectKind As Integer, ByRef EntryNumber As Integer, ByVal FieldsPerEntry As Integer, ByRef DataString As String, ByVal ScenarioCount As Integer, ByRef ScenarioPos As Integer, ByVal ScenarioString As String, ByVal ParentCount As Integer, ByRef ParentPos As Integer, ByVal ParentString As String, ByVal SepType As Integer, ByRef DataOrigin As datasourceEnum, ByVal ScenarioName As String, ByVal KeepField As Integer, ByVal CounterZeroed As Boolean, ByVal ParentFieldsPerEntry As Integer)
         Dim ScenarioFields, ParentFields As Integer
         Dim Field As Integer
         Dim ScenarioField As String = ""
@@ -135,8 +137,8 @@ Partial Module CommonStrings
             ParentFlag = 1
             If Field <= ScenarioFields Then READMOD.GetStringData(ScenarioString, ScenarioPos, SepType, ScenarioField, ScenarioFlag)
             If Field <= ParentFields Then READMOD.GetStringData(ParentString, ParentPos, SepType, ParentField, ParentFlag)
-            If Field <= ScenarioFields Then
-                If NoPairing Then
+            If Field <= ScenarioFields And Not (CounterZeroed And (ActionType = 1 Or ActionType = 4)) Then
+                If CounterZeroed Then
                     CompareDataString(ActionType, DataString, ScenarioField, "", FieldOrigin, DataOrigin, ScenarioFlag, 1, 1)
                 Else
                     CompareDataString(ActionType, DataString, ScenarioField, ParentField, FieldOrigin, DataOrigin, ScenarioFlag, ParentFlag, KeepField)

@@ -328,6 +328,12 @@ Partial Friend Class OutputForm
 			End If
 
 			GRD_JunctionDBSource.Visible = False
+
+			' The compressor/fan, valve, heat exchanger and tank summaries go with the junction tables.
+			For Each Summary As SummaryGrid In GRDLST_Summary
+				Summary.Visible = False
+				Summary.Rows = 1
+			Next Summary
 		End If
 
 

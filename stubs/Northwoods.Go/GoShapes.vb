@@ -197,14 +197,60 @@ Namespace Northwoods.Go
     <Serializable()> Public Class GoTriangle
         Inherits GoShape
 
-        ''' <summary>The corners: top middle, bottom right, bottom left of the bounds.</summary>
-        Private Function Points() As PointF()
-            Dim r As RectangleF = Bounds
-            Return New PointF() {New PointF(r.X + r.Width / 2, r.Y), New PointF(r.Right, r.Bottom), New PointF(r.X, r.Bottom)}
-        End Function
+        ' The corners, at first the top middle, bottom right and bottom left of the bounds.
+        Private mA As New PointF(5, 0), mB As New PointF(10, 10), mC As New PointF(0, 10)
+
+        Public Property A As PointF
+            Get
+                Return mA
+            End Get
+            Set(value As PointF)
+                mA = value
+                FitBoundsToCorners()
+            End Set
+        End Property
+
+        Public Property B As PointF
+            Get
+                Return mB
+            End Get
+            Set(value As PointF)
+                mB = value
+                FitBoundsToCorners()
+            End Set
+        End Property
+
+        Public Property C As PointF
+            Get
+                Return mC
+            End Get
+            Set(value As PointF)
+                mC = value
+                FitBoundsToCorners()
+            End Set
+        End Property
+
+        ''' <summary>The bounds enclose the corners.</summary>
+        Private Sub FitBoundsToCorners()
+            Dim minX As Single = Math.Min(mA.X, Math.Min(mB.X, mC.X)), minY As Single = Math.Min(mA.Y, Math.Min(mB.Y, mC.Y))
+            SetBoundsQuiet(New RectangleF(minX, minY, Math.Max(mA.X, Math.Max(mB.X, mC.X)) - minX, Math.Max(mA.Y, Math.Max(mB.Y, mC.Y)) - minY))
+            If mParent IsNot Nothing Then mParent.ChildBoundsChanged(Me)
+            InvalidateViews()
+        End Sub
+
+        ''' <summary>Moving or sizing the bounds moves or scales the corners with them.</summary>
+        Protected Overrides Sub OnBoundsChanged(old As RectangleF)
+            MyBase.OnBoundsChanged(old)
+            Dim nb As RectangleF = Bounds
+            Dim sx As Single = If(old.Width > 0, nb.Width / old.Width, 1)
+            Dim sy As Single = If(old.Height > 0, nb.Height / old.Height, 1)
+            mA = New PointF(nb.X + (mA.X - old.X) * sx, nb.Y + (mA.Y - old.Y) * sy)
+            mB = New PointF(nb.X + (mB.X - old.X) * sx, nb.Y + (mB.Y - old.Y) * sy)
+            mC = New PointF(nb.X + (mC.X - old.X) * sx, nb.Y + (mC.Y - old.Y) * sy)
+        End Sub
 
         Public Overrides Sub Paint(g As Graphics, view As GoView)
-            Dim pts As PointF() = Points()
+            Dim pts As PointF() = {mA, mB, mC}
             Dim br As Brush = PaintBrush()
             If br IsNot Nothing Then g.FillPolygon(br, pts)
             If Pen IsNot Nothing Then g.DrawPolygon(Pen, pts)

@@ -1204,4 +1204,104 @@ Public Class OutputSummaryTests
         Assert.Equal({"Fluid: Air", "Max Fluid Temperature Data= 1000 deg. K", "Min Fluid Temperature Data= 273 deg. K", "Molecular Weight =28.97 amu", "Gas Constant =0.06855 Btu/lbm-R"}, Lines.Take(5))
     End Sub
 
+    ''' <summary>
+    ''' The model of SolverEntryTests.CompressorHeadCurveInMetresGivesItsRise: compressor J2 made in its
+    ''' window, its curve H = 1200 - 20000 mdot^2 (meters, lbm/sec) typed in its curve window, between
+    ''' J1 and J3 at 14.7 psia; pipes of 50 ft x 0.1 ft.
+    ''' </summary>
+    Private Shared Sub BuildCurveCompressor()
+        Dim j As Integer = SolverTests.BuildJunctionModel(JunctionTypeEnum.PUMP, 1)
+        JctObj(JctIndexFromTag(1)).JPresKnown.Pressure = 14.7
+        SolverEntryTests.SetCurveInWindow(Of PumpForm)(j, Sub(f)
+                                                            f.BTN_PumpConfig.PerformClick()
+                                                            f.BTN_OK.PerformClick()
+                                                        End Sub, {New String() {"0", "1200"}, New String() {"0.1", "1000"}, New String() {"0.2", "400"}}, {"Head", "meters"})
+    End Sub
+
+    ''' <summary>
+    ''' Row Row of the compressor summary pressed with the right button, then Pump Results Diagram... in
+    ''' its menu: the numbers of the diagram's lines "Name = value units", by name in the order drawn.
+    ''' </summary>
+    Private Shared Function PumpDiagramNumbers(ByVal Row As Integer) As ILookup(Of String, Double)
+        Dim Grid As RENVEVIAGrid = FORMOutput.GRDLST_Summary(OutputForm.summarygridEnum.summarygridPump)
+        Dim Lines As New List(Of String)
+        Dialogs.Answer(Of ResultsDiagramForm)(Sub(f)
+                                                  Lines.AddRange(f.GoView1.Document.OfType(Of Northwoods.Go.GoText)().Select(Function(t) t.Text))
+                                                  f.BTN_Close.PerformClick()
+                                              End Sub)
+        PressCell(Grid, Row, GraphOutputTests.ColumnOf(Grid, "Mass Flow"), MouseButtons.Right)
+        Assert.True(FORMOutput.mPumpResultsDiagram.Visible)
+        GetType(ToolStrip).GetMethod("OnItemClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(FORMOutput.mQuickGraphUnits, {New ToolStripItemClickedEventArgs(FORMOutput.mPumpResultsDiagram)})
+        Dim Pairs = Lines.Select(Function(l) l.Split({" = "}, StringSplitOptions.None)).Where(Function(p) p.Length = 2 AndAlso IsNumeric(p(1).Split(" "c)(0)))
+        Return Pairs.ToLookup(Function(p) p(0), Function(p) CDbl(p(1).Split(" "c)(0)))
+    End Function
+
+    ' The curve compressor run; its summary row pressed with the right button, Pump Results
+    ' Diagram...: the diagram opens (it failed on the triangle under the compressor, and the menu
+    ' kept quiet) with the compressor's numbers, those of its row (Mass Flow, dP Static) and the hand
+    ' values of CompressorHeadCurveInMetresGivesItsRise: 0.061628 lbm/s, 13.7873 -> 15.5933 psia
+    ' (static and stagnation alike to four digits at these speeds), rise 1.8060 psid.
+    <Fact>
+    Public Sub CompressorResultsDiagramShowsTheCompressorsNumbers()
+        BuildCurveCompressor()
+        FORMMDI.MNU_AnalysisRun()
+
+        Dim Shown As ILookup(Of String, Double) = PumpDiagramNumbers(1)
+
+        Assert.Empty(Dialogs.Messages)
+        Dim Grid As RENVEVIAGrid = FORMOutput.GRDLST_Summary(OutputForm.summarygridEnum.summarygridPump)
+        Dim InRow = Function(Header As String) CDbl(Grid.TextMatrix(1, GraphOutputTests.ColumnOf(Grid, Header)))
+        Assert.InRange(Shown("Mass Flow")(0), 0.061628 * 0.999, 0.061628 * 1.001)
+        Assert.InRange(Shown("Mass Flow")(0) - InRow("Mass Flow"), -0.00005, 0.00005)
+        Assert.InRange(Shown("dP")(0), 1.806 - 0.0005, 1.806 + 0.0005)
+        Assert.InRange(Shown("dP")(0) - InRow("dP Static"), -0.0005, 0.0005)
+        For Each Name As String In {"P", "Po"}
+            Assert.InRange(Shown(Name)(0), 13.7873 - 0.005, 13.7873 + 0.005)
+            Assert.InRange(Shown(Name)(1), 15.5933 - 0.005, 15.5933 + 0.005)
+        Next
+    End Sub
+
+    ' The curve compressor model run in its base scenario; a child "Long" made by the scenario
+    ' manager's Create Child (the compressor read back from the scenario's data), J1 raised to 15
+    ' psia there, run by Analysis, Run and shown with Selected Scenarios (Base Scenario and Long):
+    ' no message (the child read its motor efficiency table from another field, NA, whose units
+    ' each row's power then asked for), each row its scenario's numbers, Base 0.061628 lbm/s and
+    ' 1.8060 psid, Long 0.067429 lbm/s and 15.7452 - 13.9431 = 1.8021 psid (hand as
+    ' CompressorHeadCurveInMetresGivesItsRise from 15 psia), and the Long row's results diagram
+    ' Long's flow.
+    <Fact>
+    Public Sub ChildScenarioCompressorRunsWithoutUnitMessages()
+        WorkspaceScenarioTests.ModelWithAChild("Long", 1, Nothing, Sub()
+                                                                     BuildCurveCompressor()
+                                                                     FORMMDI.MNU_AnalysisRun()
+                                                                 End Sub)
+        JctObj(JctIndexFromTag(1)).JPresKnown.Pressure = 15
+
+        FORMMDI.MNU_AnalysisRun()
+        WorkspaceScenarioTests.ShowSelectedScenarios({"Base Scenario", "Long"})
+
+        Assert.Empty(Dialogs.Messages)
+        Dim Grid As RENVEVIAGrid = FORMOutput.GRDLST_Summary(OutputForm.summarygridEnum.summarygridPump)
+        Dim RowOf = Function(Name As String) Enumerable.Range(1, Grid.Rows - 1).Single(Function(r) Grid.TextMatrix(r, 0) = Name)
+        For Each Hand As Object() In {New Object() {"2 Base Scenario", 0.061628, 1.806}, New Object() {"2 Long", 0.067429, 1.8021}}
+            Assert.InRange(CDbl(Grid.TextMatrix(RowOf(CStr(Hand(0))), GraphOutputTests.ColumnOf(Grid, "Mass Flow"))), CDbl(Hand(1)) - 0.00005, CDbl(Hand(1)) + 0.00005)
+            Assert.InRange(CDbl(Grid.TextMatrix(RowOf(CStr(Hand(0))), GraphOutputTests.ColumnOf(Grid, "dP Stag."))), CDbl(Hand(2)) - 0.0002, CDbl(Hand(2)) + 0.0002)
+        Next
+        Assert.InRange(PumpDiagramNumbers(RowOf("2 Long"))("Mass Flow")(0), 0.067429 * 0.999, 0.067429 * 1.001)
+    End Sub
+
+    ' The chain model run (its compressor, valve, heat exchanger and tank summaries filled), then
+    ' File, New: the new model, without results, shows no row of the old one's summaries.
+    <Fact>
+    Public Sub NewModelShowsNoSummaryRows()
+        BuildChainModel()
+        FORMMDI.MNU_AnalysisRun()
+        Assert.Equal(2, FORMOutput.GRDLST_Summary(OutputForm.summarygridEnum.summarygridPump).Rows)
+        Dialogs.AnswerMessage(DialogResult.No)
+
+        FORMMDI.MNU_FileNew()
+
+        Assert.All(FORMOutput.GRDLST_Summary, Sub(g) Assert.Equal(1, g.Rows))
+    End Sub
+
 End Class

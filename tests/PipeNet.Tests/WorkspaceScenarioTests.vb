@@ -180,9 +180,10 @@ Public Class WorkspaceScenarioTests
     ' The two-pressure model (its air read back as this program's own fluid) with a child of its
     ' base scenario (AlsoInBase done in the base first) made by the scenario manager's Create Child;
     ' the manager is handed back. The test's air has none of the database's property data: each of
-    ' the Loads scenarios loaded (the new child first) asks, and the model's fluid is kept.
-    Private Shared Function ModelWithAChild(ByVal Name As String, ByVal Loads As Integer, Optional ByVal AlsoInBase As Action = Nothing) As ScenarioMgrControl
-        BuildTwoPressureModel()
+    ' the Loads scenarios loaded (the new child first) asks, and the model's fluid is kept. Build
+    ' makes another model in place of the two-pressure one.
+    Friend Shared Function ModelWithAChild(ByVal Name As String, ByVal Loads As Integer, Optional ByVal AlsoInBase As Action = Nothing, Optional ByVal Build As Action = Nothing) As ScenarioMgrControl
+        If Build Is Nothing Then BuildTwoPressureModel() Else Build()
         If AlsoInBase IsNot Nothing Then AlsoInBase()
         SystemData.ProjectFluid(1).FluidType = FluidTypeEnum.FluidTypeArrowSingle
         Dim Manager As ScenarioMgrControl = FORMMDI.ScenarioMgrControl1
@@ -221,7 +222,7 @@ Public Class WorkspaceScenarioTests
 
     ' Output Control: the pipe parameters PipeParams added; Multi-Scenario: Selected Scenarios,
     ' the scenarios ticked in Select Scenarios (Names), OK; then Analysis, Output.
-    Private Shared Sub ShowSelectedScenarios(ByVal Names() As String, ByVal ParamArray PipeParams() As String)
+    Friend Shared Sub ShowSelectedScenarios(ByVal Names() As String, ByVal ParamArray PipeParams() As String)
         Dialogs.Answer(Of OutputPreferenceForm)(Sub(f)
                                                     If PipeParams.Length > 0 Then GraphOutputTests.AddOutputParams(f, "ot2", PipeParams)
                                                     Dialogs.Answer(Of SelectScenario_Form)(Sub(s)
