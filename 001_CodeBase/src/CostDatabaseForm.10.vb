@@ -694,18 +694,19 @@ Partial Friend Class CostDatabaseForm
         'Purpose:  This procedure returns the index of a material cost that meets the specified criteria (or zero if no cost was found).
 
         Dim i As Integer
-        Dim TempCostItem As CCostItem
+        Dim GroupName As String
 
         If CostDB.NumberOfCostGroups = 0 Then Return 0
 
         For i = 1 To CostDB.NumberOfCostGroups
             If CostDB.CostGroup(i).RefersToType = COMPDATA.objtypesEnum.objtypePipe Then
-                ' A group is matched by its first cost item's material fields, and the first
-                ' matching group wins. Each pipe group is expected to hold at least one item.
-                TempCostItem = CostDB.CostGroup(i).CostItem(1)
-                If MaterialNamesAreEqual(MaterialName, TempCostItem.MaterialName) = True AndAlso _
-                    MaterialSizesAreEqual(MaterialSize, TempCostItem.MaterialSize) = True AndAlso _
-                    MaterialTypesAreEqual(MaterialType, TempCostItem.MaterialType) = True Then
+                ' A group is matched by the material, size and type of its name ("material, size,
+                ' type"), where the cost calculation reads a pipe cost's too, and the first
+                ' matching group wins.
+                GroupName = CostDB.CostGroup(i).RefersToName
+                If MaterialNamesAreEqual(MaterialName, GetFieldFromReference(1, GroupName, sepTypeEnum.SepTypeComma)) = True AndAlso _
+                    MaterialSizesAreEqual(MaterialSize, GetFieldFromReference(2, GroupName, sepTypeEnum.SepTypeComma)) = True AndAlso _
+                    MaterialTypesAreEqual(MaterialType, GetFieldFromReference(3, GroupName, sepTypeEnum.SepTypeComma)) = True Then
                     Return i
                 End If
             End If

@@ -96,7 +96,6 @@ Friend Class ExcelExportForm
         'Opens Excel to work (else COM interop will crash, even if exception caught)
 
         Dim IsNewSpreadsheet As Boolean = False
-        Dim ExcelAppID As System.Guid
         Dim ExcelApp As Excel.Application
         Dim xlBook As Excel.Workbook
         Dim xlSheet As Excel.Worksheet
@@ -112,10 +111,8 @@ Friend Class ExcelExportForm
 
         'Start Excel and get Application object.
         'Based on: http://support.microsoft.com/kb/306022
-        ExcelAppID = New System.Guid("00024500-0000-0000-C000-000000000046")
-        ' Starts a new Excel process through the CLSID in ExcelAppID rather than attaching to an
-        ' already running one.
-        ExcelApp = CType(Activator.CreateInstance(Type.GetTypeFromCLSID(ExcelAppID)), Microsoft.Office.Interop.Excel.Application)
+        ' Starts a new Excel rather than attaching to an already running one.
+        ExcelApp = New Excel.Application
         If ExcelApp Is Nothing Then
             MsgBox("Excel could not be started.", vbExclamation, AFTAppName)
             Return False
@@ -294,7 +291,7 @@ Friend Class ExcelExportForm
 
     End Sub
 
-    Private Sub GRD_DisplayOrder_MouseClick(sender As Object, e As System.Windows.Forms.MouseEventArgs)
+    Private Sub GRD_DisplayOrder_MouseClick(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles GRD_DisplayOrder.MouseClick
 
         'Show column visibility context menu on a column menu
         Dim Col As Integer

@@ -1,4 +1,4 @@
-' Analysis setup jobs: the cost settings, the solution control's limits and its advanced defaults, each from the main window; the sizing panel's design requirements.
+' Analysis setup jobs: the cost settings, the solution control's limits and its advanced defaults, each from the main window; the sizing panel's design requirements; the cost database window's pipe material export.
 Public Class AnalysisSetupTests
     Implements IDisposable
 
@@ -658,6 +658,88 @@ Public Class AnalysisSetupTests
         With UnitFamily(MONETARY_UNITS)
             Assert.Equal(1.0, .UnitType(.GetCustomIndex("U.S. Dollars")).ConvertMultiply)
         End With
+    End Sub
+
+    ' Database, Cost Database, New for the internal database, Pipe Materials: Steel - ANSI 1 inch
+    ' costs 9.35 and 2 inch 18.4 dollars per length (feet), typed in the grid. Export of the
+    ' material, with the Installation column hidden by the grid's right-press menu, writes a
+    ' workbook: 4 header rows, the shown categories on row 5, then per size its row for all types
+    ' with the typed cost, and a row for each of its types.
+    <Fact>
+    Public Sub PipeMaterialCostsTypedInTheCostDatabaseWindowAreExported()
+        Dim Book As String = TempFile("Material Costs.xlsx")
+        OpenCostDatabaseWindow(
+            Sub(frm)
+                Dim Steel As TreeNode = frm.TVW_Materials.Nodes.Cast(Of TreeNode).First(Function(n) n.Text = "Steel - ANSI")
+                For Each Size As String() In {New String() {"1 inch", "9.35"}, New String() {"2 inch", "18.4"}}
+                    frm.TVW_Materials.SelectedNode = Steel.Nodes.Cast(Of TreeNode).First(Function(n) n.Text = Size(0))
+                    frm.BTN_NewMaterialCost.PerformClick()
+                    frm.GRD_MaterialCosts.StartEditing(8, 1)
+                    Dim CostPer As ComboBox = CType(frm.GRD_MaterialCosts.Editor, ComboBox)
+                    CostPer.SelectedIndex = CostPer.FindStringExact("Length")
+                    CostPer.DroppedDown = False
+                    frm.GRD_MaterialCosts.StartEditing(7, 1)
+                    frm.GRD_MaterialCosts.EditText = Size(1)
+                    frm.GRD_MaterialCosts.FinishEditing(True)
+                Next
+                frm.TVW_Materials.SelectedNode = Steel
+                Dialogs.Answer(Of ExcelExportForm)(
+                    Sub(f)
+                        HideExportColumn(f, "Installation")
+                        Dialogs.AnswerFile(Book)
+                        f.BTN_Export.PerformClick()
+                    End Sub)
+            End Sub)
+        Assert.Equal("Cost data has been exported to '" & Book & "'", Dialogs.Messages.First())
+        Dim Sheet As Microsoft.Office.Interop.Excel.Worksheet = New Microsoft.Office.Interop.Excel.Application().Workbooks.Open(Book).Worksheets(1)
+        Dim Rows As IEnumerable(Of String) = {5, 6, 9}.Select(Function(r) String.Join("|", Enumerable.Range(1, 6).Select(Function(c) CStr(Sheet.Cells(r, c).Value))))
+        Assert.Equal({"Material Name|Size|Type|Material|Maintenance|", "Steel - ANSI|1 inch|all types|9.35||", "Steel - ANSI|2 inch|all types|18.4||"}, Rows)
+    End Sub
+
+    ' The same export with every column hidden by the right-press menu: Export tells the user to
+    ' show at least one category and writes nothing.
+    <Fact>
+    Public Sub PipeMaterialExportWithEveryColumnHiddenAsksForOne()
+        Dim Book As String = TempFile("Material Costs.xlsx")
+        OpenCostDatabaseWindow(
+            Sub(frm)
+                Dialogs.Answer(Of ExcelExportForm)(
+                    Sub(f)
+                        For Each Category As String In {"Material Name", "Size", "Type", "Material", "Installation", "Maintenance"}
+                            HideExportColumn(f, Category)
+                        Next
+                        f.BTN_Export.PerformClick()
+                        f.BTN_Cancel.PerformClick()
+                    End Sub)
+            End Sub)
+        Assert.Equal("You must select at least one category to be displayed.", Dialogs.Messages.First())
+        Assert.False(IO.File.Exists(Book))
+    End Sub
+
+    ' Database, Cost Database, New for the internal database, its Pipe Materials tab; Act, then
+    ' Export, and Close (its offer to save answered OK, which saves nothing).
+    Private Shared Sub OpenCostDatabaseWindow(ByVal Act As Action(Of CostDatabaseForm))
+        Dialogs.Answer(Of CostDatabaseForm)(
+            Sub(frm)
+                frm.BTN_New.PerformClick()
+                frm.TAB_Specs.SelectedTab = frm.TAB_PipeMaterials
+                Act(frm)
+                frm.BTN_MaterialExport.PerformClick()
+                frm.BTN_Close.PerformClick()
+            End Sub)
+        Dialogs.Answer(Of DatabaseSelectionForm)(Sub(frm)
+                                                     frm.LST_Databases.SelectedIndex = frm.LST_Databases.FindStringExact(COMPDATA.DatabaseObj(1).Description)
+                                                     frm.BTN_Select.PerformClick()
+                                                 End Sub)
+        FORMMDI.MNU_DatabaseCostDatabaseCreate()
+    End Sub
+
+    ' The export window's right-press on its grid, then the menu's item Category: that column hidden.
+    Private Shared Sub HideExportColumn(ByVal f As ExcelExportForm, ByVal Category As String)
+        GetType(Control).GetMethod("OnMouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.GRD_DisplayOrder, {New MouseEventArgs(MouseButtons.Right, 1, 20, 10, 0)})
+        For Each Item As ToolStripItem In f.MNU_GridContextMenu.Items.Cast(Of ToolStripItem).Where(Function(i) i.Text = Category).ToArray()
+            Item.PerformClick()
+        Next
     End Sub
 
 End Class
