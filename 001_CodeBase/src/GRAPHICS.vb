@@ -3098,7 +3098,7 @@ Module GRAPHICS
         ''' The mapped value of each pipe (Values(PipeIndex)), absolute when DisplayAbsValue is set.
         ''' Only steady pipe parameters have values here; other groups give none.
         ''' </summary>
-        Private Function PipeValues() As Double()
+        Friend Function PipeValues() As Double()
             Dim Values() As Double = Nothing
             If Group <> OutputParamGroupEnum.paramGroupPipe Or MaxPipeIndex < 1 Then Return Nothing
             If Not OutputData.IsThereOutput And Not PipeOutputParams(ParamID).InputType Then Return Nothing
@@ -3140,7 +3140,8 @@ Module GRAPHICS
                 Dim Hue As Double = 160.0
                 If NumberOfConditions > 1 Then Hue = 160.0 * (NumberOfConditions - i) / (NumberOfConditions - 1)
                 Dim c As New AFTHSLColor(Hue, 240.0, 120.0)
-                Dim BandValue As Single = Min + (Max - Min) * i / NumberOfConditions
+                ' The top band is Max itself (the sum in Single falls short of it by its rounding).
+                Dim BandValue As Single = If(i = NumberOfConditions, Max, Min + (Max - Min) * i / NumberOfConditions)
                 If Not ColorMap.ContainsKey(c) Then ColorMap.Add(c, New Tuple(Of Operators, Single)(Operators.LessThanEqual, BandValue))
             Next
         End Sub
@@ -3149,7 +3150,7 @@ Module GRAPHICS
             Grid.Rows = ColorMap.Count + 1
             Dim r As Integer = 1
             For Each c As AFTHSLColor In ColorMap.Keys
-                Grid.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpBackColor, r, 0) = CType(c, Color)
+                Grid.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpBackColor, r, 3) = CType(c, Color)
                 Grid.TextMatrix(r, 1) = OperatorText(ColorMap(c).Item1)
                 Grid.TextMatrix(r, 2) = CStr(ColorMap(c).Item2)
                 r += 1
@@ -3209,16 +3210,20 @@ Module GRAPHICS
         End Sub
 
         ''' <summary>
-        ''' Colours the workspace pipes (LayerColor) by their band; a pipe that meets no band keeps
-        ''' its layer colour. Refresh redraws the workspace afterwards.
+        ''' Colours the workspace pipes (LayerColor) by their band; a pipe that meets no band (each
+        ''' pipe, with no bands) takes its layer colour back. Refresh redraws the workspace
+        ''' afterwards.
         ''' </summary>
         Friend Sub ApplyMapOrAnimationToWorkspace(ByVal Refresh As Boolean)
             If PipeObj Is Nothing Then Return
             Dim Values() As Double = PipeValues()
-            If Values Is Nothing Or ColorMap.Count = 0 Then Return
             For i As Integer = 1 To MaxPipeIndex
                 If PipeObj(i) Is Nothing OrElse PipeObj(i).GoPipe Is Nothing Then Continue For
-                Dim v As Double = Values(i)
+                Dim Layer As Workspace_Layers_DS.LayerSettingPipesJunctionsCombinedRow = WorkspaceLayersDS.LayerSettingPipesJunctionsCombined.FindByObjectTypeObjectTag(objtypesEnum.objtypePipe, PipeObj(i).Number)
+                PipeObj(i).GoPipe.LayerColor = If(Layer Is Nothing, Color.Transparent, ColorTranslator.FromOle(Layer.Color))
+                If Values Is Nothing Then Continue For
+                ' Compared in Single, as Max, Min and the bands are held.
+                Dim v As Single = CSng(Values(i))
                 If v <= GetSpecialOutputFlags(0, True) Then Continue For
                 For Each c As AFTHSLColor In ColorMap.Keys
                     Dim Hit As Boolean

@@ -364,6 +364,8 @@ Partial Friend Class WorkspaceLayers_ColorMap_Form
 
         SetupColorMapGrid()
         EnableOrDisableButtons()
+        ' With no bands, each pipe takes its layer colour back.
+        LocalColorMapInfo.ApplyMapOrAnimationToWorkspace(True)
     End Sub
 
     Private Sub BTN_RemoveColor_RemoveSetting_Click(sender As Object, e As EventArgs) Handles BTN_RemoveColor_RemoveSetting.Click
@@ -575,7 +577,7 @@ Partial Friend Class WorkspaceLayers_ColorMap_Form
         TTController.HideHint()
     End Sub
 
-    Private Sub BTN_DefaultLocation_Click(sender As Object, e As EventArgs)
+    Private Sub BTN_DefaultLocation_Click(sender As Object, e As EventArgs) Handles BTN_DefaultLocation.Click
         'If NOT WSLabelDefaultLocation, then set to TRUE... update pipe label
         Dim msg As New StringBuilder()
         msg.Append("All current text locations will be reset to ").Append(AFTAppName).AppendLine(" default values.").AppendLine("Do you want to continue?")

@@ -1680,7 +1680,9 @@ Module Workspace_Layers_Module
 
     ''' <summary>
     ''' The label text with the lines the visible standard layers give the pipe (IsPipe) or
-    ''' junction of tag Tag (GenerateAllSelectedDisplayTextValues) added below it, layer by layer.
+    ''' junction of tag Tag (GenerateAllSelectedDisplayTextValues) added below it, layer by layer,
+    ''' then, for a pipe, the value of the visible colour map when it shows its value on the
+    ''' workspace.
     ''' </summary>
     Friend Function AddLayerDisplayText(ByVal LabelStr As String, ByVal IsPipe As Boolean, ByVal Tag As Integer) As String
         For Each Layer As Workspace_Layers_DS.LayerRow In WorkspaceLayersDS.Layer.Select("", "layersort asc")
@@ -1692,6 +1694,14 @@ Module Workspace_Layers_Module
                 LabelStr = LabelStr & Line
             Next
         Next
+        Dim Map As ColorMapInfo = Nothing
+        If IsPipe AndAlso ColorMapInfoByLayer.TryGetValue(FORMMDI.WorkspaceLayers.CurrentColorMapLayerID(), Map) AndAlso Map.AddValueToWorkspace Then
+            Dim Values() As Double = Map.PipeValues()
+            If Values IsNot Nothing AndAlso PipeIndexFromTag(Tag) > 0 Then
+                If Len(LabelStr) > 0 Then LabelStr = LabelStr & vbCrLf
+                LabelStr = LabelStr & GetDisplayTextLine(New ParameterCombination(Map.Group, Map.ParamID, Map.Units), Values(PipeIndexFromTag(Tag)))
+            End If
+        End If
         Return LabelStr
     End Function
 

@@ -195,13 +195,93 @@ Public Class WorkspaceDisplayTests
         LabelRight()
     End Sub
 
-    ' The base layer's options, opened by a click on its options cell on the layers tab.
-    Private Shared Function BaseLayerOptions() As Workspace_Layers_Setup_Form
+    ' The two-pressure model with a second pipe P2 from J1, 2000 ft long, to J3 at 14.7 psia, run
+    ' (hand flows as in LayerOptionsColourAndResultAreDrawn, 4.409E-4 lbm/sec in P1 and half that in
+    ' P2: 0.02645 and 0.01323 lbm/min), the base layer's pipes (0, 160, 0), then on the layers tab
+    ' New Layer, Color Map "Flow" and its settings: Mass Flow Rate, lbm/min, 5 conditions. The
+    ' bands run from P2's flow to P1's in fifths, blue, cyan, green, yellow, red (hues 240 to 0
+    ' deg.), each shown in the Pipe Color column (they went to the hidden column 0); P1 is drawn
+    ' red (its flow, above the top band's Single sum, met no band), P2 blue. Show Value on
+    ' Workspace Label adds each pipe's flow in lbm/min below its label (P1's stayed "P1"), and
+    ' unticked takes it off; P1's label dragged by (60, 80), Reset Label Locations, Yes, puts it
+    ' back (the button did nothing); Clear All, Yes, draws both pipes in the base layer's green
+    ' again (they kept the band colours).
+    <Fact>
+    Public Sub ColorMapLayerSettingsWork()
+        BuildTwoPressureModel()
+        With New AFTAPI.AFTAPIService
+            Assert.Equal("", .AFTAPIAddJctByCoords(JunctionTypeEnum.PRESSURE_KNOWN, 3, 400, 300))
+            Assert.Equal("", .AFTAPIAddPipe(2, 1, 3))
+        End With
+        AutoConnectAll(False)
+        With JctObj(JctIndexFromTag(3))
+            .JPresKnown.Pressure = 14.7!
+            .JPresKnown.PressureUnits = "psia"
+            .JPresKnown.Temperature = 68
+            .JPresKnown.TemperatureUnits = "deg. F"
+            .IsJctDefined(False, False)
+        End With
+        With PipeObj(2)
+            .LengthUnits = "feet"
+            .AddLengthSegment(2000)
+            .IDUnits = "feet"
+            .ID = 0.05
+            .IsPipeDefined(True)
+        End With
+        SetModelStatus(False, True, False)
+        FORMMDI.MNU_AnalysisRun()
+        Dim Base As Workspace_Layers_Setup_Form = BaseLayerOptions()
+        Base.UC_PipeJunctions.tb_PipesAll.PerformClick()
+        AnswerColor(Drawing.Color.FromArgb(0, 160, 0))
+        Base.UC_PipeJunctions.clr_PipeColorHeader.PerformClick()
+        Base.BTN_OK.PerformClick()
+        Dialogs.Answer(Of General_Textbox_Form)(Sub(f)
+                                                    f.TXT_Name.Text = "Flow"
+                                                    f.BTN_OK.PerformClick()
+                                                End Sub)
+        FORMMDI.WorkspaceLayers.bbNewColorMapAnimation.PerformClick()
+        Dim Map As WorkspaceLayers_ColorMap_Form = BaseLayerOptions(0).UC_ColorMap
+        Change_ComboBox_ListIndex(Map.CMB_Parameter, "Mass Flow Rate", False, False, False)
+        Change_ComboBox_ListIndex(Map.CMB_Units, "lbm/min", False, False, False)
+        Change_ComboBox_ListIndex(Map.CMB_NumberOfConditions, "5", False, False, False)
+        Assert.Equal("Pipe" & vbCrLf & "Color", Map.GRD_ColorMap.TextMatrix(0, 3))
+        Dim Bands As Drawing.Color() = {Drawing.Color.Blue, Drawing.Color.Cyan, Drawing.Color.Lime, Drawing.Color.Yellow, Drawing.Color.Red}
+        Assert.Equal(Bands.Select(Function(c) c.ToArgb()), Enumerable.Range(1, 5).Select(Function(r) CType(Map.GRD_ColorMap.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpBackColor, r, 3), Drawing.Color).ToArgb()))
+        Dim Pipes As Drawing.PointF() = {2, 3}.Select(Function(j) New Drawing.PointF((JctCentre(1).X + JctCentre(j).X) / 2, (JctCentre(1).Y + JctCentre(j).Y) / 2)).ToArray()
+        Mouse(1, New Drawing.PointF(600, 500), New Drawing.PointF(600, 500))
+        Assert.Equal({Drawing.Color.Red.ToArgb(), Drawing.Color.Blue.ToArgb()}, Pipes.Select(Function(p) Drawn(p).ToArgb()))
+
+        Map.CHK_ShowValueOnWorkspace.Checked = True
+        Dim Hand As Double() = {0.02645, 0.01323}
+        For i As Integer = 1 To 2
+            Dim Lines As String() = PipeObj(i).GoPipe.AFTLabel.Text.Split({vbCrLf}, StringSplitOptions.None)
+            Assert.Equal("P" & i, Lines(0).Trim())
+            Assert.Matches("^m'=[0-9.]+ lbm/min$", Lines(1))
+            Assert.InRange(Val(Lines(1).Substring(3)), Hand(i - 1) * 0.98, Hand(i - 1) * 1.02)
+        Next
+        Dim Label As AFTDiagramLabel = PipeObj(1).GoPipe.AFTLabel, Before As Drawing.PointF = Label.Location
+        Mouse(1, Label.Center, New Drawing.PointF(Label.Center.X + 20, Label.Center.Y + 30), New Drawing.PointF(Label.Center.X + 40, Label.Center.Y + 60), New Drawing.PointF(Label.Center.X + 60, Label.Center.Y + 80))
+        Assert.Equal(New Drawing.PointF(Before.X + 60, Before.Y + 80), Label.Location)
+        Dialogs.AnswerMessage(DialogResult.Yes)
+        Map.BTN_DefaultLocation.PerformClick()
+        Assert.StartsWith("All current text locations will be reset", Dialogs.Messages.Last())
+        Assert.Equal(Before, Label.Location)
+        Map.CHK_ShowValueOnWorkspace.Checked = False
+        Assert.Equal("P1", Label.Text.Trim())
+
+        Dialogs.AnswerMessage(DialogResult.Yes)
+        Map.BTN_RemoveColor_ClearAll.PerformClick()
+        Assert.All(Pipes, Sub(p) Assert.Equal(Drawing.Color.FromArgb(0, 160, 0).ToArgb(), Drawn(p).ToArgb()))
+    End Sub
+
+    ' The base layer's options (or, Root 0, the first colour map layer's), opened by a click on
+    ' its options cell on the layers tab.
+    Private Shared Function BaseLayerOptions(Optional ByVal Root As Integer = 1) As Workspace_Layers_Setup_Form
         Dim Layers As Workspace_Layers_UC = FORMMDI.WorkspaceLayers
         FORMMDI.DockLayer.DockManager1.ActivePanel = FORMMDI.DockLayer.DockPanel1
         FORMMDIControls.tabTop.SelectedTabPage = FORMMDIControls.tbLayers
         Dim Tree As DevExpress.XtraTreeList.TreeList = Layers.TreeList_Layer
-        Tree.FocusedNode = Tree.Nodes(1).Nodes(0) ' the row the click is on
+        Tree.FocusedNode = Tree.Nodes(Root).Nodes(0) ' the row the click is on
         Dim Cell As Drawing.Rectangle = Tree.ViewInfo.RowsInfo(Tree.FocusedNode).Cells.First(Function(c) c.Column Is Layers.cl_Options).Bounds
         GetType(Control).GetMethod("OnMouseDown", Hidden).Invoke(Tree, New Object() {New MouseEventArgs(MouseButtons.Left, 1, Cell.X + Cell.Width \ 2, Cell.Y + Cell.Height \ 2, 0)})
         Assert.True(Layers.frmWorkspaceLayersSetup.Visible)
