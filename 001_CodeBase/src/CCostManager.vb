@@ -210,7 +210,7 @@ Friend Class CCostManager
         If NoneIfEmpty(MaterialName) = "None" Or MaterialName = "All Materials" Then Return True
         For m = 1 To Math.Min(NumMaterials, UBound(Materials))
             If Materials(m) IsNot Nothing AndAlso Materials(m).Name = MaterialName Then
-                If NoneIfEmpty(MaterialSize) = "None" Or MaterialSize = "All Sizes" Then Return True
+                If NoneIfEmpty(MaterialSize) = "None" Or String.Compare(MaterialSize, "All Sizes", True) = 0 Then Return True
                 For s = 1 To Materials(m).NumSizes
                     If Materials(m).PipeSize(s).Name = MaterialSize Then Return True
                 Next s

@@ -271,6 +271,9 @@ NextItem:
                 ' The name, and later the size, are rewritten to the stored spelling as soon as
                 ' they match. They stay rewritten even when the function ends up returning False.
                 MaterialName = TempMaterials(IndexMaterial).Name
+                ' The costs of a whole material or size are kept as "Name, all sizes, all types" and
+                ' "Name, Size, all types", as the window names them and the export writes them.
+                If MaterialSizesAreEqual(MaterialSize, AllSizes) AndAlso MaterialTypesAreEqual(MaterialType, AllTypes) Then Return True
 
                 'now pipe size
                 For IndexSize = 1 To TempMaterials(IndexMaterial).NumSizes
@@ -278,6 +281,7 @@ NextItem:
                     If MaterialSizesAreEqual(MaterialSize, TempMaterials(IndexMaterial).PipeSize(IndexSize).Name) = True Then
 
                         MaterialSize = TempMaterials(IndexMaterial).PipeSize(IndexSize).Name
+                        If MaterialTypesAreEqual(MaterialType, AllTypes) Then Return True
 
                         'now pipe type
                         For IndexType = 1 To TempMaterials(IndexMaterial).PipeSize(IndexSize).NumTypes

@@ -1,4 +1,4 @@
-' Analysis setup jobs: the cost settings, the solution control's limits and its advanced defaults, each from the main window; the sizing panel's design requirements; the cost database window's pipe material export.
+' Analysis setup jobs: the cost settings, the solution control's limits and its advanced defaults, each from the main window; the sizing panel's design requirements; the cost database window's pipe material export and import.
 Public Class AnalysisSetupTests
     Implements IDisposable
 
@@ -671,17 +671,8 @@ Public Class AnalysisSetupTests
         OpenCostDatabaseWindow(
             Sub(frm)
                 Dim Steel As TreeNode = frm.TVW_Materials.Nodes.Cast(Of TreeNode).First(Function(n) n.Text = "Steel - ANSI")
-                For Each Size As String() In {New String() {"1 inch", "9.35"}, New String() {"2 inch", "18.4"}}
-                    frm.TVW_Materials.SelectedNode = Steel.Nodes.Cast(Of TreeNode).First(Function(n) n.Text = Size(0))
-                    frm.BTN_NewMaterialCost.PerformClick()
-                    frm.GRD_MaterialCosts.StartEditing(8, 1)
-                    Dim CostPer As ComboBox = CType(frm.GRD_MaterialCosts.Editor, ComboBox)
-                    CostPer.SelectedIndex = CostPer.FindStringExact("Length")
-                    CostPer.DroppedDown = False
-                    frm.GRD_MaterialCosts.StartEditing(7, 1)
-                    frm.GRD_MaterialCosts.EditText = Size(1)
-                    frm.GRD_MaterialCosts.FinishEditing(True)
-                Next
+                TypeLengthCost(frm, Steel.Nodes.Cast(Of TreeNode).First(Function(n) n.Text = "1 inch"), "9.35")
+                TypeLengthCost(frm, Steel.Nodes.Cast(Of TreeNode).First(Function(n) n.Text = "2 inch"), "18.4")
                 frm.TVW_Materials.SelectedNode = Steel
                 Dialogs.Answer(Of ExcelExportForm)(
                     Sub(f)
@@ -694,6 +685,58 @@ Public Class AnalysisSetupTests
         Dim Sheet As Microsoft.Office.Interop.Excel.Worksheet = New Microsoft.Office.Interop.Excel.Application().Workbooks.Open(Book).Worksheets(1)
         Dim Rows As IEnumerable(Of String) = {5, 6, 9}.Select(Function(r) String.Join("|", Enumerable.Range(1, 6).Select(Function(c) CStr(Sheet.Cells(r, c).Value))))
         Assert.Equal({"Material Name|Size|Type|Material|Maintenance|", "Steel - ANSI|1 inch|all types|9.35||", "Steel - ANSI|2 inch|all types|18.4||"}, Rows)
+    End Sub
+
+    ' Steel - ANSI's costs typed for all sizes (5 dollars a foot) and for 2 inch (18.4), exported,
+    ' then read back with Material Import into a cost database made New for the internal
+    ' database: its 2 inch and Steel - ANSI nodes show them, and saved, available and connected it
+    ' prices pipe 1 (Steel - ANSI 2 inch Schedule 40, 1000 ft), which both costs fit, in the cost
+    ' report at (18.4 + 5) x 1000 = 23,400 dollars.
+    <Fact>
+    Public Sub PipeMaterialCostsExportedAreImportedIntoANewCostDatabase()
+        BuildTwoPressureModel()
+        PipeObj(1).Material = "Steel - ANSI"
+        PipeObj(1).Size = "2 inch"
+        PipeObj(1).MaterialType = "Schedule 40"
+        Dim Book As String = TempFile("Material Costs.xlsx")
+        OpenCostDatabaseWindow(
+            Sub(frm)
+                Dim Steel As TreeNode = frm.TVW_Materials.Nodes.Cast(Of TreeNode).First(Function(n) n.Text = "Steel - ANSI")
+                TypeLengthCost(frm, Steel, "5")
+                TypeLengthCost(frm, Steel.Nodes.Cast(Of TreeNode).First(Function(n) n.Text = "2 inch"), "18.4")
+                frm.TVW_Materials.SelectedNode = Steel
+                Dialogs.Answer(Of ExcelExportForm)(Sub(f)
+                                                       Dialogs.AnswerFile(Book)
+                                                       f.BTN_Export.PerformClick()
+                                                   End Sub)
+            End Sub)
+        Dim Shown As String = ""
+        OpenCostDatabaseWindow(
+            Sub(frm)
+                Dialogs.AnswerFile(Book)
+                frm.BTN_MaterialImport.PerformClick()
+                frm.TVW_Materials.SelectedNode = frm.TVW_Materials.Nodes.Cast(Of TreeNode).First(Function(n) n.Text = "Steel - ANSI").Nodes.Cast(Of TreeNode).First(Function(n) n.Text = "2 inch")
+                Shown = frm.GRD_MaterialCosts.TextMatrix(7, 1)
+                frm.TVW_Materials.SelectedNode = frm.TVW_Materials.SelectedNode.Parent
+                Shown &= "|" & frm.GRD_MaterialCosts.TextMatrix(7, 1)
+                frm.TXT_Description.Text = "Imported Costs"
+                Dialogs.AnswerFile(TempFile("Imported Costs.cst"))
+                Dialogs.AnswerMessage(DialogResult.Yes)
+                frm.BTN_Save.PerformClick()
+            End Sub, Export:=False)
+        Assert.Equal("18.4|5", Shown)
+        Dialogs.Messages.Clear()
+        FORMMDI.MNU_Analysis_CostCalc(optlevelEnum.optlevelCostReportOnly)
+        Dialogs.Answer(Of OptimizationControlForm)(Sub(frm)
+                                                       frm.OPT_Optimize_CalculateCosts.Checked = True
+                                                       frm.LST_Objectives.SetItemChecked(0, True) ' Material
+                                                       frm.BTN_OK.PerformClick()
+                                                   End Sub)
+        FORMMDI.MNU_AnalysisOptimization()
+        PipeObj(1).OptimizeFlag = optlevelEnum.optlevelCostReportOnly
+        FORMMDI.MNU_AnalysisRun()
+        Assert.Empty(Dialogs.Messages)
+        Assert.Equal("Total of All Model Costs = 23,400  U.S. Dollars", FORMOutput.LST_GeneralOutput.Items.Cast(Of Object).Last().ToString())
     End Sub
 
     ' The same export with every column hidden by the right-press menu: Export tells the user to
@@ -717,14 +760,14 @@ Public Class AnalysisSetupTests
     End Sub
 
     ' Database, Cost Database, New for the internal database, its Pipe Materials tab; Act, then
-    ' Export, and Close (its offer to save answered OK, which saves nothing).
-    Private Shared Sub OpenCostDatabaseWindow(ByVal Act As Action(Of CostDatabaseForm))
+    ' Export unless told not, and Close (an offer to save answered OK, which saves nothing).
+    Private Shared Sub OpenCostDatabaseWindow(ByVal Act As Action(Of CostDatabaseForm), Optional ByVal Export As Boolean = True)
         Dialogs.Answer(Of CostDatabaseForm)(
             Sub(frm)
                 frm.BTN_New.PerformClick()
                 frm.TAB_Specs.SelectedTab = frm.TAB_PipeMaterials
                 Act(frm)
-                frm.BTN_MaterialExport.PerformClick()
+                If Export Then frm.BTN_MaterialExport.PerformClick()
                 frm.BTN_Close.PerformClick()
             End Sub)
         Dialogs.Answer(Of DatabaseSelectionForm)(Sub(frm)
@@ -740,6 +783,19 @@ Public Class AnalysisSetupTests
         For Each Item As ToolStripItem In f.MNU_GridContextMenu.Items.Cast(Of ToolStripItem).Where(Function(i) i.Text = Category).ToArray()
             Item.PerformClick()
         Next
+    End Sub
+
+    ' Node selected, New material cost, its Per row set to Length and its cost row to Cost.
+    Private Shared Sub TypeLengthCost(ByVal frm As CostDatabaseForm, ByVal Node As TreeNode, ByVal Cost As String)
+        frm.TVW_Materials.SelectedNode = Node
+        frm.BTN_NewMaterialCost.PerformClick()
+        frm.GRD_MaterialCosts.StartEditing(8, 1)
+        Dim CostPer As ComboBox = CType(frm.GRD_MaterialCosts.Editor, ComboBox)
+        CostPer.SelectedIndex = CostPer.FindStringExact("Length")
+        CostPer.DroppedDown = False
+        frm.GRD_MaterialCosts.StartEditing(7, 1)
+        frm.GRD_MaterialCosts.EditText = Cost
+        frm.GRD_MaterialCosts.FinishEditing(True)
     End Sub
 
 End Class
