@@ -84,6 +84,7 @@ Partial Class GeneralJunctionOptimizationForm
 		'GRD_ConstraintParams
 		'
 		Me.GRD_ConstraintParams.Cols = 4
+		Me.GRD_ConstraintParams.Editable = C1.Win.C1FlexGrid.Classic.EditableSettings.flexEDKbdMouse
 		Me.GRD_ConstraintParams.FixedCols = 0
 		Me.GRD_ConstraintParams.Location = New System.Drawing.Point(204, 28)
 		Me.GRD_ConstraintParams.Name = "GRD_ConstraintParams"

@@ -45,12 +45,12 @@ Partial Friend Class WorkspaceForm
         End If
     End Sub
 
-    Private Sub AftPanel1_SizeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles AftPanel1.SizeChanged
+    Private Sub RenveviaPanel1_SizeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles RenveviaPanel1.SizeChanged
         Dim minw As Integer = 72 + ToolStrip1.Padding.Left
         Dim min As Integer = minw + ToolStrip1.Padding.Right + 4
         Dim midw As Integer = 108 + ToolStrip1.Padding.Left + ToolStrip1.Padding.Right + 4
         Dim maxw As Integer = 144 + ToolStrip1.Padding.Left + ToolStrip1.Padding.Right + 4
-        With AftPanel1
+        With RenveviaPanel1
             .MinimumSize = New System.Drawing.Size(min, 0)
             .MaximumSize = New System.Drawing.Size(maxw, 0)
             ' A width strictly between min and max snaps to midw, so the toolbox settles at one of
@@ -64,17 +64,17 @@ Partial Friend Class WorkspaceForm
             Try
                 ' Docked in this form or detached, the panel needs no outer sizing. Otherwise the
                 ' parent is the floating tools window.
-                If AftPanel1.Parent Is Nothing Then
-                ElseIf AftPanel1.Parent Is Me Then
+                If RenveviaPanel1.Parent Is Nothing Then
+                ElseIf RenveviaPanel1.Parent Is Me Then
                 Else
-                    With CType(AftPanel1.Parent, wrkSpacetools)
+                    With CType(RenveviaPanel1.Parent, wrkSpacetools)
                         ' The floating window's client area follows the panel width, and it cannot
                         ' be narrowed below the result.
-                        .ClientSize = New System.Drawing.Size(AftPanel1.Width, CType(AftPanel1.Parent, wrkSpacetools).ClientRectangle.Height)
+                        .ClientSize = New System.Drawing.Size(RenveviaPanel1.Width, CType(RenveviaPanel1.Parent, wrkSpacetools).ClientRectangle.Height)
                         .MinimumSize = New System.Drawing.Size(.Width, 0)
                         ' The maximum outer width adds the window border, which is outer width
                         ' minus client width, to the panel's maximum. Height is capped at 600.
-                        .MaximumSize = New System.Drawing.Size(AftPanel1.MaximumSize.Width + (.Width - .ClientSize.Width), 600)
+                        .MaximumSize = New System.Drawing.Size(RenveviaPanel1.MaximumSize.Width + (.Width - .ClientSize.Width), 600)
                     End With
                 End If
             Catch ex As Exception
@@ -101,16 +101,16 @@ Partial Friend Class WorkspaceForm
         Dim loc As Point
         ' The dialog opens beside the toolbox, on the diagram side of the splitter. When floating
         ' (Fill) it is offset by its own width. Any other dock leaves the default start position.
-        If AftPanel1.Dock = DockStyle.Left Then
+        If RenveviaPanel1.Dock = DockStyle.Left Then
             loc = Me.PointToScreen(Splitter1.Location)
             frm_IconChange.StartPosition = FormStartPosition.Manual
             frm_IconChange.Location = New Point(loc.X + Splitter1.Width, loc.Y)
-        ElseIf AftPanel1.Dock = DockStyle.Right Then
+        ElseIf RenveviaPanel1.Dock = DockStyle.Right Then
             loc = Me.PointToScreen(Splitter1.Location)
             frm_IconChange.StartPosition = FormStartPosition.Manual
             frm_IconChange.Location = New Point(loc.X - frm_IconChange.Width, loc.Y)
-        ElseIf AftPanel1.Dock = DockStyle.Fill Then
-            loc = AftPanel1.Parent.PointToScreen(AftPanel1.Location)
+        ElseIf RenveviaPanel1.Dock = DockStyle.Fill Then
+            loc = RenveviaPanel1.Parent.PointToScreen(RenveviaPanel1.Location)
             frm_IconChange.StartPosition = FormStartPosition.Manual
             frm_IconChange.Location = New Point(loc.X + frm_IconChange.Width, loc.Y)
         End If
@@ -134,15 +134,15 @@ Partial Friend Class WorkspaceForm
     Private Sub LeftToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles LeftToolStripMenuItem.Click
         ' While docked in this form, only the side changes. While floating, the tools window is
         ' told the side and then closed.
-        If AftPanel1.Parent Is Me Then
+        If RenveviaPanel1.Parent Is Me Then
             wrkSpacetools.DockLR(True)
         Else
-            CType(AftPanel1.Parent, wrkSpacetools).dockleft = True
-            CType(AftPanel1.Parent, wrkSpacetools).Close()
+            CType(RenveviaPanel1.Parent, wrkSpacetools).dockleft = True
+            CType(RenveviaPanel1.Parent, wrkSpacetools).Close()
         End If
-        ' WinForms docks controls from back to front. After these calls AftPanel1 is furthest back
+        ' WinForms docks controls from back to front. After these calls RenveviaPanel1 is furthest back
         ' and takes the edge first, then the splitter, then the diagram panels fill what remains.
-        AftPanel1.BringToFront()
+        RenveviaPanel1.BringToFront()
         Splitter1.BringToFront()
         DiagramWS.BringToFront()
         pnlDiagram.BringToFront()
@@ -151,11 +151,11 @@ Partial Friend Class WorkspaceForm
     Private Sub FloatToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles FloatToolStripMenuItem.Click
         ' Floating happens only from the docked state. When already floating, only the z-order is
         ' refreshed.
-        If AftPanel1.Parent Is Me Then
+        If RenveviaPanel1.Parent Is Me Then
             Dim f As New wrkSpacetools
-            AftPanel1.BorderShowRight = False
-            AftPanel1.BorderShowLeft = False
-            f.LoadTools(AftPanel1)
+            RenveviaPanel1.BorderShowRight = False
+            RenveviaPanel1.BorderShowLeft = False
+            f.LoadTools(RenveviaPanel1)
 
             ' Owning the window to FORMMDI keeps it above the main window and minimizes it with
             ' it.
@@ -169,13 +169,13 @@ Partial Friend Class WorkspaceForm
     End Sub
 
     Private Sub RightToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles RightToolStripMenuItem.Click
-        If AftPanel1.Parent Is Me Then
+        If RenveviaPanel1.Parent Is Me Then
             wrkSpacetools.DockLR(False)
         Else
-            CType(AftPanel1.Parent, wrkSpacetools).dockleft = False
-            CType(AftPanel1.Parent, wrkSpacetools).Close()
+            CType(RenveviaPanel1.Parent, wrkSpacetools).dockleft = False
+            CType(RenveviaPanel1.Parent, wrkSpacetools).Close()
         End If
-        AftPanel1.BringToFront()
+        RenveviaPanel1.BringToFront()
         Splitter1.BringToFront()
         DiagramWS.BringToFront()
         pnlDiagram.BringToFront()

@@ -30,7 +30,6 @@ Partial Class WorkspaceForm
     Public WithEvents IMG_Optional As System.Windows.Forms.PictureBox
     Public WithEvents IMG_Clip As System.Windows.Forms.PictureBox
     Public WithEvents _IMG_HiddenJctIcon_0 As System.Windows.Forms.PictureBox
-    Friend WithEvents AftPanel1 As CodeBase.AFTPanel
     Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents UserDefaultsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents FathomDefaultsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem

@@ -45,9 +45,9 @@ Partial Module GlobalMod
         'first remove all but file name
         LastIndex = 0
         ' The scan starts one short of the end, so the last character is never treated as a
-        ' separator; "C:\dir\" returns "dir\". Only backslash and colon split the path.
+        ' separator; "C:\dir\" returns "dir\". Backslash, forward slash and colon split the path.
         For ChrPos = FileLen - 1 To 1 Step -1
-            If Mid(FullPath, ChrPos, 1) = "\" Or Mid(FullPath, ChrPos, 1) = ":" Then
+            If Mid(FullPath, ChrPos, 1) = "\" Or Mid(FullPath, ChrPos, 1) = "/" Or Mid(FullPath, ChrPos, 1) = ":" Then
                 LastIndex = ChrPos
                 Exit For
             End If

@@ -201,6 +201,9 @@ Namespace C1.Win.C1Command
                     MyBase.TabPages.Insert(pos, page)
                 Else
                     MyBase.TabPages.Remove(page)
+                    ' Mono keeps the index of a selected page taken out, and the page that comes to
+                    ' hold it stays hidden; the selected page shows, as when it is selected.
+                    If MyBase.SelectedTab IsNot Nothing Then CType(MyBase.SelectedTab, Control).Visible = True
                 End If
             Finally
                 _moving = False

@@ -326,6 +326,21 @@ Public Class JobTests
         Assert.Contains("Total Cost Of Items In Sizing = 19,393  lbm", Lines)
     End Sub
 
+    ''' <summary>The project's one pipe size range, "Range", of the discrete sizes Sizes (ft).</summary>
+    Friend Shared Sub SetDiscreteRange(ByVal ParamArray Sizes As Double())
+        ReDim PipeSizeRange(1)
+        NumberOfProjectPipeSizeRanges = 1
+        With PipeSizeRange(1)
+            .Name = "Range"
+            .DiameterVariation = DiameterVariationEnum.Discrete
+            .NumDiscreteSizes = Sizes.Length
+            ReDim .DiscreteSizeList(Sizes.Length)
+            For i As Integer = 1 To Sizes.Length
+                .DiscreteSizeList(i).TrueDiameter = Sizes(i - 1)
+            Next
+        End With
+    End Sub
+
     <Fact>
     Public Sub DiscreteSizingRunStepsUpToTheCandidateThatCarriesTheFlow()
         BuildTwoPressureModel()
@@ -341,18 +356,7 @@ Public Class JobTests
             ReDim .ObjectiveCostType(1)
             .ObjectiveCostType(1) = optobjCostTypeEnum.optobjCostTypeFlowVolume
         End With
-        Dim Sizes As Double() = {0.03, 0.04, 0.05, 0.06, 0.08}
-        ReDim PipeSizeRange(1)
-        NumberOfProjectPipeSizeRanges = 1
-        With PipeSizeRange(1)
-            .Name = "Range"
-            .DiameterVariation = DiameterVariationEnum.Discrete
-            .NumDiscreteSizes = Sizes.Length
-            ReDim .DiscreteSizeList(Sizes.Length)
-            For i As Integer = 1 To Sizes.Length
-                .DiscreteSizeList(i).TrueDiameter = Sizes(i - 1)
-            Next
-        End With
+        SetDiscreteRange(0.03, 0.04, 0.05, 0.06, 0.08)
         PipeConstraints.ConstraintSet(PipeConstraints.CreateConstraintSet("Flow")).AddConstraintParam(CConstraintManager.pipeconstEnums.CNPIPE_MIN_MFLOW, "", CSng(HandMassFlow * 1.2), "lbm/sec")
         PipeObj(1).OptimizeFlag = optlevelEnum.optlevelDiscrete
         PipeObj(1).PipeSizeRangeName = "Range"
@@ -1128,6 +1132,28 @@ Public Class JobTests
         Assert.True(SolverConverged, SolverMessage)
         Assert.Equal(2.0446!, JctObj(J).JValve.LossValue(diaChangeEnum.diaSolver))
         Assert.InRange(PipeResults(2).Mdot, 0.0599, 0.0601)
+    End Sub
+
+    ' The workspace toolbox's "<  <>  >" menu: Float puts the toolbox in a window of its own, Dock
+    ' Right and Dock Left put it back on that side. Its width snaps to 72, 108 or 144 pixels of
+    ' buttons plus the tool strip's padding (4 + 4) and 4: 84, 120 or 156; a splitter drag to 100
+    ' gives 120.
+    <Fact>
+    Public Sub ToolboxFloatsDocksRightAndLeftAndSnapsItsWidth()
+        Dim Toolbox As AFTPanel = FORMWorkspace.RenveviaPanel1
+        FORMWorkspace.FloatToolStripMenuItem.PerformClick()
+        Dim Tools As wrkSpacetools = Assert.IsType(Of wrkSpacetools)(Toolbox.Parent)
+        Assert.True(Tools.Visible)
+        Assert.Equal(DockStyle.Fill, Toolbox.Dock)
+        FORMWorkspace.RightToolStripMenuItem.PerformClick()
+        Assert.Same(FORMWorkspace, Toolbox.Parent)
+        Assert.Equal(DockStyle.Right, Toolbox.Dock)
+        Assert.False(Tools.Visible)
+        FORMWorkspace.LeftToolStripMenuItem.PerformClick()
+        Assert.Equal(DockStyle.Left, Toolbox.Dock)
+        Assert.Equal(84, Toolbox.Width)
+        FORMWorkspace.Splitter1.SplitPosition = 100
+        Assert.Equal(120, Toolbox.Width)
     End Sub
 
 End Class

@@ -618,4 +618,129 @@ Public Class JunctionFormsTests
         Next
     End Sub
 
+    ' In a Constraints window's grid: scrolls to the row Name and ticks its Apply box, then types
+    ' "abc" into its Value cell and Enter (refused with the window's message), then Value and Enter,
+    ' as the mouse and keys reach the grid.
+    Private Shared Sub ApplyConstraint(ByVal Grid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic, ByVal Name As String, ByVal Value As String)
+        Dim Row As Integer = Enumerable.Range(1, Grid.Rows - 1).First(Function(r) Grid.TextMatrix(r, 1) = Name)
+        Dim Hidden As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        Grid.TopRow = Row
+        GraphOutputTests.ClickCell(Grid, Row, 0)
+        GraphOutputTests.ClickCell(Grid, Row, 2)
+        GetType(Control).GetMethod("OnKeyPress", Hidden).Invoke(Grid, {New KeyPressEventArgs("a"c)})
+        For Each Typed As String In {"abc", Value}
+            Grid.Editor.Text = Typed
+            GetType(Control).GetMethod("OnKeyDown", Hidden).Invoke(Grid.Editor, {New KeyEventArgs(Keys.Enter)})
+        Next
+    End Sub
+
+    ' A pipe's Constraints window: a set "Speed" of a minimum velocity of 2.5 ft/s, given to pipe 1
+    ' (air from 14.8 to 14.7 psia at 68 deg. F, 1000 ft), which is sized for the least flow volume
+    ' among 0.03, 0.04, 0.05 and 0.06 ft. Hand, laminar isothermal flow, mdot = pi D^4 (P1^2 -
+    ' P2^2) / (256 mu R T L) (mu = 1.8169E-5 Pa-s, R = 287.05 J/kg-K, T = 293.15 K) and V = mdot
+    ' R T / (P A): 0.04 ft carries 1.80E-4 lbm/s at 1.891 ft/s (inlet) to 1.904 (outlet), 0.05 ft
+    ' 4.39E-4 lbm/s at 2.955 to 2.975 ft/s, the smallest size at 2.5 ft/s or more.
+    <Fact>
+    Public Sub PipeConstraintSetTakesItsVelocityAndSizesThePipe()
+        BuildTwoPressureModel()
+        ' Automatic sizing is a licensed module: the test starts behind its check.
+        FORMMDI.APS_ANS_SizingMode = aps_ans_sizingmodeEnum.aps_ans_sizingmodeNetwork
+        JobTests.SetDiscreteRange(0.03, 0.04, 0.05, 0.06)
+        Dialogs.Answer(Of PipeForm)(Sub(f)
+                                        f.TAB_Specs.SelectedTab = f.TAB_Sizing
+                                        f.BTN_Constraints.PerformClick()
+                                        f.OPT_Optimize_Optimize.Checked = True
+                                        f.OPT_IncludeCost_All.Checked = True
+                                        f.LST_SizeRanges.SelectedIndex = 0
+                                        f.TXT_InnerDiameter.Text = "0.1"
+                                        Change_ComboBox_ListIndex(f.CMB_InnerDiameterUnits, "feet", False, False, False)
+                                        f.BTN_SelectConstraint_All.PerformClick()
+                                        f.BTN_OK.PerformClick()
+                                    End Sub)
+        Dialogs.Answer(Of PipeOptimizationForm)(Sub(f)
+                                                    Try
+                                                        f.BTN_CreateConstraintSet.PerformClick()
+                                                        ApplyConstraint(f.GRD_ConstraintParams, "Velocity Minimum", "2.5")
+                                                    Finally
+                                                        f.BTN_OK.PerformClick()
+                                                    End Try
+                                                End Sub)
+        Dialogs.Answer(Of NameForm)(Sub(f)
+                                        f.TXT_Name.Text = "Speed"
+                                        f.BTN_OK.PerformClick()
+                                    End Sub)
+        FORMWorkspace.WorkspacePipeIndex = 1
+        OpenSpecWindow()
+        Assert.Equal({"Only real numbers allowed in this field."}, Dialogs.Messages)
+        With PipeConstraints.ConstraintSet(1)
+            Assert.Equal("Speed", .SetName)
+            Assert.Equal(1, .NumConstraintParams)
+            Assert.Equal(CInt(CConstraintManager.pipeconstEnums.CNPIPE_MIN_VEL), CInt(.ConstraintType(1)))
+            Assert.Equal(2.5!, .ConstraintValue(1))
+            Assert.Equal("feet/sec", .ConstraintUnits(1))
+        End With
+        ' The sizing panel: least flow volume, the set offered with its velocity, discrete sizing.
+        Dim PageShown = Function() FORMSizingPanel.SplitContainerControl1.Panel1.Controls(0)
+        FORMMDI.SetActiveForm(FORMSizingPanel)
+        CType(PageShown(), SizingObjectiveUC).OPT_Obj_FlowVolume.Checked = True
+        For Page As Integer = 1 To 3
+            FORMSizingPanel.BTN_ButtonPanelRight.PerformClick()
+        Next
+        Dim Req As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic = CType(PageShown(), SizingDesignRequirementsUC).GRD_DesignRequirements
+        Assert.Equal({"Speed", "Velocity", "Minimum", "2.5", "feet/sec"}, {Req.TextMatrix(1, 1), Req.TextMatrix(1, 2), Req.TextMatrix(1, 4), Req.TextMatrix(1, 5), Req.TextMatrix(1, 6)})
+        FORMSizingPanel.BTN_ButtonPanelRight.PerformClick()
+        CType(PageShown(), SizingMethodUC).OPT_Optimize_Discrete.Checked = True
+        FORMMDI.MNU_AnalysisRun()
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.Equal(0.05, PipeObj(1).IDFeet(diaChangeEnum.diaSolver), 4)
+        Assert.InRange(PipeResults(1).Vel1, 2.93, 2.99)
+    End Sub
+
+    ' A compressor's Constraints window opens on its Constraint Sets page; a set "Rise" of a
+    ' maximum stagnation pressure rise of 33.3 psid made there is stored and offered in the
+    ' compressor's window, which takes it.
+    <Fact>
+    Public Sub CompressorConstraintSetIsMadeOnItsShownPage()
+        BuildTwoPressureModel()
+        Dim J As Integer = AddJunctionBetween(JunctionTypeEnum.PUMP)
+        ' Automatic sizing is a licensed module: the test starts behind its check.
+        FORMMDI.APS_ANS_SizingMode = aps_ans_sizingmodeEnum.aps_ans_sizingmodeNetwork
+        Dim PageShown, GridShown As Boolean
+        Dim Offered As String = Nothing
+        Dialogs.Answer(Of PumpForm)(Sub(f)
+                                        f.TAB_Specs.SelectedTab = f.TAB_Sizing
+                                        f.BTN_Constraints.PerformClick()
+                                        f.BTN_SelectConstraint_All.PerformClick()
+                                        Offered = String.Join(", ", f.LST_Constraints.CheckedItems.Cast(Of AFTListItem).Select(Function(i) i.Name))
+                                        f.BTN_OK.PerformClick()
+                                    End Sub)
+        Dialogs.Answer(Of PumpOptimizationForm)(Sub(f)
+                                                    PageShown = f.TAB_ConstraintSets.Visible
+                                                    GridShown = f.GRD_ConstraintParams.Visible
+                                                    Try
+                                                        f.BTN_CreateConstraintSet.PerformClick()
+                                                        ApplyConstraint(f.GRD_ConstraintParams, "Pressure Rise Stagnation Maximum", "33.3")
+                                                    Finally
+                                                        f.BTN_OK.PerformClick()
+                                                    End Try
+                                                End Sub)
+        Dialogs.Answer(Of NameForm)(Sub(f)
+                                        f.TXT_Name.Text = "Rise"
+                                        f.BTN_OK.PerformClick()
+                                    End Sub)
+        OpenJunctionWindow(J)
+        Assert.True(PageShown)
+        Assert.True(GridShown)
+        Assert.Equal({"Only real numbers allowed in this field."}, Dialogs.Messages)
+        With PumpConstraints.ConstraintSet(1)
+            Assert.Equal("Rise", .SetName)
+            Assert.Equal(1, .NumConstraintParams)
+            Assert.Equal(33.3!, .ConstraintValue(1))
+            Assert.Equal("psid", .ConstraintUnits(1))
+        End With
+        Assert.Equal("Rise", Offered)
+        Assert.Equal(1, JctObj(J).JPump.NumConstraints)
+        Assert.Equal("Rise", JctObj(J).JPump.ConstraintName(1))
+    End Sub
+
 End Class

@@ -152,4 +152,47 @@ Public Class StartTests
         End Try
     End Sub
 
+    ' The start-up window offers the user's recent model (the sample beside the program), and
+    ' picked there it opens as by File > Open: its three junctions and two pipes, its name, its
+    ' folder the current one. The steps are StartForm_Load's with the start-up window asked for.
+    <Fact>
+    Public Sub StartUpWindowOpensARecentModel()
+        Dim ModelFile As String = IO.Path.Combine(IO.Path.GetDirectoryName(GetType(MDI_Form).Assembly.Location), "Sample.aro")
+        Dialogs.Watch()
+        StartBehindLicenceCheck()
+        Try
+            ' The recent files, as the user's INI holds them.
+            LastFile(1) = ModelFile
+            FORMMDI.Show()
+            FORMMDI.ScenarioMgrControl1.initialize()
+            FORMMDI.Visible = True
+            FORMMDI.SetActiveForm(FORMWorkspace)
+            Dim Offered As String = Nothing
+            Dialogs.Answer(Of StartupControl)(Sub(f)
+                                                  Offered = f.LLBL_File1.Text
+                                                  GetType(LinkLabel).GetMethod("OnLinkClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.LLBL_File1, {New LinkLabelLinkClickedEventArgs(f.LLBL_File1.Links(0))})
+                                              End Sub)
+            Dim StartUp As New StartupControl
+            StartUp.ShowDialog(FORMMDI)
+            Assert.Equal(StartupControl.FormExitOptions.startupOpenModel, StartUp.FormExitType)
+            ProjectPathName = StartUp.FileToOpen.Trim
+            ProjectName = Trim(ProjectPathName)
+            Environment.CurrentDirectory = GetFolderPathOnly(ProjectPathName)
+            OldProject()
+            ChangeMenus(1)
+            Read_INI_Layout()
+            If LayoutRead = False Then FORMWorkspace.Show()
+            SetupDemo()
+            FORMMDI.SetAppEnabled(True)
+            Assert.Contains("Sample.aro", Offered)
+            Assert.Empty(Dialogs.Messages)
+            Assert.Equal(IO.Path.GetDirectoryName(ModelFile), Environment.CurrentDirectory.TrimEnd("/"c))
+            Assert.Equal(AFTAppName & " - Sample.aro", FORMMDI.Text)
+            Assert.Equal(3, MaxJctIndex)
+            Assert.Equal(2, MaxPipeIndex)
+        Finally
+            CloseMainWindow()
+        End Try
+    End Sub
+
 End Class
