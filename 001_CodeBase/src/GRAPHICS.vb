@@ -3210,9 +3210,9 @@ Module GRAPHICS
         End Sub
 
         ''' <summary>
-        ''' Colours the workspace pipes (LayerColor) by their band; a pipe that meets no band (each
-        ''' pipe, with no bands) takes its layer colour back. Refresh redraws the workspace
-        ''' afterwards.
+        ''' Colours the workspace pipes (LayerColor), their labels (WSLabelColor) or both, as
+        ''' ColorOption says, by their band; a pipe that meets no band (each pipe, with no bands) takes
+        ''' its layer colour and the pipe label colour back. Refresh redraws the workspace afterwards.
         ''' </summary>
         Friend Sub ApplyMapOrAnimationToWorkspace(ByVal Refresh As Boolean)
             If PipeObj Is Nothing Then Return
@@ -3221,6 +3221,8 @@ Module GRAPHICS
                 If PipeObj(i) Is Nothing OrElse PipeObj(i).GoPipe Is Nothing Then Continue For
                 Dim Layer As Workspace_Layers_DS.LayerSettingPipesJunctionsCombinedRow = WorkspaceLayersDS.LayerSettingPipesJunctionsCombined.FindByObjectTypeObjectTag(objtypesEnum.objtypePipe, PipeObj(i).Number)
                 PipeObj(i).GoPipe.LayerColor = If(Layer Is Nothing, Color.Transparent, ColorTranslator.FromOle(Layer.Color))
+                PipeObj(i).WSLabelColor = WorkspacePref.PipeLabelColor
+                PipeObj(i).GoPipe.AFTLabel.TextColor = PipeObj(i).WSLabelColor
                 If Values Is Nothing Then Continue For
                 ' Compared in Single, as Max, Min and the bands are held.
                 Dim v As Single = CSng(Values(i))
@@ -3242,6 +3244,7 @@ Module GRAPHICS
                     End Select
                     If Hit Then
                         If ColorOption <> ColorOptions.Labels Then PipeObj(i).GoPipe.LayerColor = CType(c, Color)
+                        If ColorOption <> ColorOptions.Pipes Then PipeObj(i).WSLabelColor = CType(c, Color) : PipeObj(i).GoPipe.AFTLabel.TextColor = PipeObj(i).WSLabelColor
                         Exit For
                     End If
                 Next

@@ -493,7 +493,7 @@ Partial Friend Class WorkspaceLayers_ColorMap_Form
         ' More than 1 row means at least one colour band exists to remove.
         If GRD_ColorMap.Rows > 1 And (Not BTN_RemoveColor_ClearAll.Enabled Or Not BTN_RemoveColor_RemoveSetting.Enabled) Then BTN_RemoveColor_ClearAll.Enabled = True : BTN_RemoveColor_RemoveSetting.Enabled = True
         EnableOrDisableButtons()   'Call here to ensure Redraw asbe is switched
-        LocalColorMapInfo.ApplyMapOrAnimationToWorkspace(False)
+        LocalColorMapInfo.ApplyMapOrAnimationToWorkspace(True)
     End Sub
     Private Function ColorIsDuplicate() As Boolean
         'COMMENT: A typical function that checks for duplicate color messages

@@ -220,12 +220,14 @@ Partial Friend Class WorkspaceLayers_ColorMap_Form
 
         Else
             If LocalColorMapInfo.AutoChooseParameter Then
-                'pflw has priority over flo if output has both
+                ' Mass flow when there is output, else the length (an input). The layer holds the
+                ' pick before the list shows it: the layers' warning icon, updated then, reads it.
                 If ComponentData.OutputData.IsThereOutput Then
-                    CMB_Parameter.AFTListSetSelectedItem(14) 'pflw
+                    LocalColorMapInfo.ParamID = 4 'mass flow
                 Else
-                    CMB_Parameter.AFTListSetSelectedItem(102) 'flo
+                    LocalColorMapInfo.ParamID = 102 'length
                 End If
+                CMB_Parameter.AFTListSetSelectedItem(LocalColorMapInfo.ParamID)
                 ' The parameter is picked automatically only once. Later loads use the layer's
                 ' ParamID.
                 LocalColorMapInfo.AutoChooseParameter = False
@@ -411,7 +413,7 @@ Partial Friend Class WorkspaceLayers_ColorMap_Form
 
         PIC_UserDefined.Visible = LocalColorMapInfo.UserInputExists
 
-        LocalColorMapInfo.ApplyMapOrAnimationToWorkspace(False)
+        LocalColorMapInfo.ApplyMapOrAnimationToWorkspace(True)
     End Sub
 
     Private Sub OPT_ColorPipes_CheckedChanged(sender As Object, e As EventArgs) Handles OPT_ColorPipes.CheckedChanged

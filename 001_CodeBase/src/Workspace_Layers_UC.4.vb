@@ -498,9 +498,10 @@ Partial Public Class Workspace_Layers_UC
             frmWorkspaceLayersSetup.ShowInTaskbar = False 'Prevent form from showing as separate window in task bar
 
             Dim lr As Workspace_Layers_DS.LayerRow = CType(Node.Tag, Workspace_Layers_DS.LayerRow)
-            ' Color map settings need less room, so that form is 400 high instead of 668.
+            ' Color map settings need less room, so that form is 430 high (its minimum height, which
+            ' WinForms gives it for 400; Mono kept 400, half hiding Reset Label Locations), not 668.
             If lr.LayerCategory = LayerCategoryEnum.ColorResultsAnimations Then
-                frmWorkspaceLayersSetup.Height = 400
+                frmWorkspaceLayersSetup.Height = 430
             Else
                 frmWorkspaceLayersSetup.Height = 668
             End If

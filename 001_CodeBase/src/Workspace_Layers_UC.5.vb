@@ -102,7 +102,7 @@ Partial Public Class Workspace_Layers_UC
                 ' focused node.
                 Dim layerrow As Workspace_Layers_DS.LayerRow = e.Node.Tag
                 If layerrow.LayerCategory = 1 Then
-                    frmWorkspaceLayersSetup.Height = 400
+                    frmWorkspaceLayersSetup.Height = 430
                 Else
                     frmWorkspaceLayersSetup.Height = 668
                 End If

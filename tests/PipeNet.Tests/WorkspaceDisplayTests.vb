@@ -195,10 +195,7 @@ Public Class WorkspaceDisplayTests
         LabelRight()
     End Sub
 
-    ' The two-pressure model with a second pipe P2 from J1, 2000 ft long, to J3 at 14.7 psia, run
-    ' (hand flows as in LayerOptionsColourAndResultAreDrawn, 4.409E-4 lbm/sec in P1 and half that in
-    ' P2: 0.02645 and 0.01323 lbm/min), the base layer's pipes (0, 160, 0), then on the layers tab
-    ' New Layer, Color Map "Flow" and its settings: Mass Flow Rate, lbm/min, 5 conditions. The
+    ' The colour map layer's settings, as in FlowColorMap: Mass Flow Rate, lbm/min, 5 conditions. The
     ' bands run from P2's flow to P1's in fifths, blue, cyan, green, yellow, red (hues 240 to 0
     ' deg.), each shown in the Pipe Color column (they went to the hidden column 0); P1 is drawn
     ' red (its flow, above the top band's Single sum, met no band), P2 blue. Show Value on
@@ -208,39 +205,7 @@ Public Class WorkspaceDisplayTests
     ' again (they kept the band colours).
     <Fact>
     Public Sub ColorMapLayerSettingsWork()
-        BuildTwoPressureModel()
-        With New AFTAPI.AFTAPIService
-            Assert.Equal("", .AFTAPIAddJctByCoords(JunctionTypeEnum.PRESSURE_KNOWN, 3, 400, 300))
-            Assert.Equal("", .AFTAPIAddPipe(2, 1, 3))
-        End With
-        AutoConnectAll(False)
-        With JctObj(JctIndexFromTag(3))
-            .JPresKnown.Pressure = 14.7!
-            .JPresKnown.PressureUnits = "psia"
-            .JPresKnown.Temperature = 68
-            .JPresKnown.TemperatureUnits = "deg. F"
-            .IsJctDefined(False, False)
-        End With
-        With PipeObj(2)
-            .LengthUnits = "feet"
-            .AddLengthSegment(2000)
-            .IDUnits = "feet"
-            .ID = 0.05
-            .IsPipeDefined(True)
-        End With
-        SetModelStatus(False, True, False)
-        FORMMDI.MNU_AnalysisRun()
-        Dim Base As Workspace_Layers_Setup_Form = BaseLayerOptions()
-        Base.UC_PipeJunctions.tb_PipesAll.PerformClick()
-        AnswerColor(Drawing.Color.FromArgb(0, 160, 0))
-        Base.UC_PipeJunctions.clr_PipeColorHeader.PerformClick()
-        Base.BTN_OK.PerformClick()
-        Dialogs.Answer(Of General_Textbox_Form)(Sub(f)
-                                                    f.TXT_Name.Text = "Flow"
-                                                    f.BTN_OK.PerformClick()
-                                                End Sub)
-        FORMMDI.WorkspaceLayers.bbNewColorMapAnimation.PerformClick()
-        Dim Map As WorkspaceLayers_ColorMap_Form = BaseLayerOptions(0).UC_ColorMap
+        Dim Map As WorkspaceLayers_ColorMap_Form = FlowColorMap()
         Change_ComboBox_ListIndex(Map.CMB_Parameter, "Mass Flow Rate", False, False, False)
         Change_ComboBox_ListIndex(Map.CMB_Units, "lbm/min", False, False, False)
         Change_ComboBox_ListIndex(Map.CMB_NumberOfConditions, "5", False, False, False)
@@ -273,6 +238,75 @@ Public Class WorkspaceDisplayTests
         Map.BTN_RemoveColor_ClearAll.PerformClick()
         Assert.All(Pipes, Sub(p) Assert.Equal(Drawing.Color.FromArgb(0, 160, 0).ToArgb(), Drawn(p).ToArgb()))
     End Sub
+
+    ' The colour map layer's settings as a user first sees them (FlowColorMap): Color Pipes checked
+    ' (none was: the window's load stopped at the layers' warning icon, which read the new map's
+    ' parameter 0), Mass Flow Rate picked (it picked parameter 14, Pressure Static Maximum, for the
+    ' pipe flow) and Reset Label Locations inside the window (cut in half at 400 high). On the
+    ' Workspace tab, 5 conditions: P1, the higher flow, red on the screen; Reverse Colors shows it
+    ' blue at once (a screen copy; it stayed red until something else redrew the workspace). Color
+    ' Pipe Labels draws P1 in the base layer's green again and its label blue; Color Pipes and
+    ' Labels draws both blue (the labels stayed black).
+    <Fact>
+    Public Sub ColorMapLayerOptionsAreShownAndDrawn()
+        Dim Map As WorkspaceLayers_ColorMap_Form = FlowColorMap()
+        Assert.Equal({True, False, False}, {Map.OPT_ColorPipes.Checked, Map.OPT_ColorLabels.Checked, Map.OPT_ColorBoth.Checked})
+        Assert.Equal("Mass Flow Rate", Map.CMB_Parameter.Text)
+        Assert.InRange(Map.BTN_DefaultLocation.Bottom, 0, Map.Parent.ClientSize.Height)
+        FORMMDI.DockLayer.TabbedView1.Controller.Activate(FORMMDI.DockLayer.GetDocument(PrimaryWindowEnum.WORKSPACE_WINDOW))
+        Change_ComboBox_ListIndex(Map.CMB_NumberOfConditions, "5", False, False, False)
+        Dim P1 As New Drawing.PointF((JctCentre(1).X + JctCentre(2).X) / 2, JctCentre(1).Y)
+        Mouse(1, New Drawing.PointF(600, 500), New Drawing.PointF(600, 500)) ' takes P2's selection off
+        Assert.Equal(Drawing.Color.Red.ToArgb(), OnScreen(P1).ToArgb())
+        Map.BTN_ReverseColorSpread.PerformClick()
+        Assert.Equal(Drawing.Color.Blue.ToArgb(), OnScreen(P1).ToArgb())
+        Map.OPT_ColorLabels.PerformClick()
+        Assert.Equal(Drawing.Color.FromArgb(0, 160, 0).ToArgb(), Drawn(P1).ToArgb())
+        Assert.Equal(240.0F, DrawnText(PipeObj(1).GoPipe.AFTLabel).GetHue())
+        Map.OPT_ColorBoth.PerformClick()
+        Assert.Equal(Drawing.Color.Blue.ToArgb(), Drawn(P1).ToArgb())
+        Assert.Equal(240.0F, DrawnText(PipeObj(1).GoPipe.AFTLabel).GetHue())
+    End Sub
+
+    ' The two-pressure model with a second pipe P2 from J1, 2000 ft long, to J3 at 14.7 psia, run
+    ' (hand flows as in LayerOptionsColourAndResultAreDrawn, 4.409E-4 lbm/sec in P1 and half that in
+    ' P2: 0.02645 and 0.01323 lbm/min), the base layer's pipes (0, 160, 0), then on the layers tab
+    ' New Layer, Color Map "Flow" and its settings.
+    Private Shared Function FlowColorMap() As WorkspaceLayers_ColorMap_Form
+        BuildTwoPressureModel()
+        With New AFTAPI.AFTAPIService
+            Assert.Equal("", .AFTAPIAddJctByCoords(JunctionTypeEnum.PRESSURE_KNOWN, 3, 400, 300))
+            Assert.Equal("", .AFTAPIAddPipe(2, 1, 3))
+        End With
+        AutoConnectAll(False)
+        With JctObj(JctIndexFromTag(3))
+            .JPresKnown.Pressure = 14.7!
+            .JPresKnown.PressureUnits = "psia"
+            .JPresKnown.Temperature = 68
+            .JPresKnown.TemperatureUnits = "deg. F"
+            .IsJctDefined(False, False)
+        End With
+        With PipeObj(2)
+            .LengthUnits = "feet"
+            .AddLengthSegment(2000)
+            .IDUnits = "feet"
+            .ID = 0.05
+            .IsPipeDefined(True)
+        End With
+        SetModelStatus(False, True, False)
+        FORMMDI.MNU_AnalysisRun()
+        Dim Base As Workspace_Layers_Setup_Form = BaseLayerOptions()
+        Base.UC_PipeJunctions.tb_PipesAll.PerformClick()
+        AnswerColor(Drawing.Color.FromArgb(0, 160, 0))
+        Base.UC_PipeJunctions.clr_PipeColorHeader.PerformClick()
+        Base.BTN_OK.PerformClick()
+        Dialogs.Answer(Of General_Textbox_Form)(Sub(f)
+                                                    f.TXT_Name.Text = "Flow"
+                                                    f.BTN_OK.PerformClick()
+                                                End Sub)
+        FORMMDI.WorkspaceLayers.bbNewColorMapAnimation.PerformClick()
+        Return BaseLayerOptions(0).UC_ColorMap
+    End Function
 
     ' The base layer's options (or, Root 0, the first colour map layer's), opened by a click on
     ' its options cell on the layers tab.
@@ -348,6 +382,27 @@ Public Class WorkspaceDisplayTests
         Dim Point As Drawing.Point = FORMWorkspace.DiagramWS.ConvertDocToView(At)
         Using Picture As Drawing.Bitmap = FORMWorkspace.DiagramWS.GetBitmap()
             Return Picture.GetPixel(Point.X, Point.Y)
+        End Using
+    End Function
+
+    ' The colour the workspace draws a label's text in (its darkest point: the text's edges are
+    ' blended with the white behind it).
+    Private Shared Function DrawnText(ByVal Label As AFTDiagramLabel) As Drawing.Color
+        Dim TopLeft As Drawing.Point = FORMWorkspace.DiagramWS.ConvertDocToView(Label.Bounds.Location)
+        Dim BottomRight As Drawing.Point = FORMWorkspace.DiagramWS.ConvertDocToView(New Drawing.PointF(Label.Bounds.Right, Label.Bounds.Bottom))
+        Using Picture As Drawing.Bitmap = FORMWorkspace.DiagramWS.GetBitmap()
+            Return (From x In Enumerable.Range(TopLeft.X, BottomRight.X - TopLeft.X) From y In Enumerable.Range(TopLeft.Y, BottomRight.Y - TopLeft.Y) Select Picture.GetPixel(x, y)).OrderBy(Function(c) c.GetBrightness()).First()
+        End Using
+    End Function
+
+    ' The colour the screen shows at a document point of the workspace (a screen copy), once the
+    ' windows have drawn what they were asked to.
+    Private Shared Function OnScreen(ByVal At As Drawing.PointF) As Drawing.Color
+        Application.DoEvents()
+        Dim Point As Drawing.Point = FORMWorkspace.DiagramWS.PointToScreen(FORMWorkspace.DiagramWS.ConvertDocToView(At))
+        Using Shot As New Drawing.Bitmap(1, 1)
+            Drawing.Graphics.FromImage(Shot).CopyFromScreen(Point, Drawing.Point.Empty, New Drawing.Size(1, 1))
+            Return Shot.GetPixel(0, 0)
         End Using
     End Function
 
