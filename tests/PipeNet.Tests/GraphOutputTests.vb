@@ -1319,4 +1319,20 @@ Public Class GraphOutputTests
         End Using
     End Sub
 
+    ' A pipe without heat transfer has no wall, outer surface or ambient temperature: the pipe table
+    ' shows N/A in those columns at its first fill, as a unit change and the Heat Transfer table do
+    ' (it showed the not-applicable flag -9E+29 as a number).
+    <Fact>
+    Public Sub PipeWithoutHeatTransferShowsNAForItsWallTemperatures()
+        BuildTwoPressureModel()
+        Dialogs.Answer(Of OutputPreferenceForm)(Sub(f)
+                                                    OutputSummaryTests.PickColumns(f, "ot2", "Temperature Wall Inlet", "Temperature Outer Surface Outlet", "Temperature Ambient")
+                                                    f.BTN_OK.PerformClick()
+                                                End Sub)
+        FORMMDI.MNU_AnalysisOutput()
+        FORMMDI.MNU_AnalysisRun()
+        Dim Grid As RENVEVIAGrid = FORMOutput.GRD_PipeOutput
+        Assert.Equal({"N/A", "N/A", "N/A"}, {"Twall In", "T Outer Surf Out", "T Ambient"}.Select(Function(h) Grid.TextMatrix(1, ColumnOf(Grid, h))))
+    End Sub
+
 End Class

@@ -333,7 +333,7 @@ Public Class OutputSummaryTests
     End Sub
 
     ''' <summary>In the Output Control's tab TabName ("ot" and the summary's type), the parameters Names added to the columns.</summary>
-    Private Shared Sub PickColumns(ByVal f As OutputPreferenceForm, ByVal TabName As String, ByVal ParamArray Names() As String)
+    Friend Shared Sub PickColumns(ByVal f As OutputPreferenceForm, ByVal TabName As String, ByVal ParamArray Names() As String)
         f.TBS_OutputType.SelectedTab = f.TBS_OutputType.TabPages(TabName)
         GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.TBS_OutputType, {EventArgs.Empty})
         f.LST_OutputTypeParameters.ClearSelected()
