@@ -158,7 +158,10 @@ Partial Module SolveMod
                 Case PipeOutputParameters.OUT_PIPE_RHO_O_IN : Kind = ValueKindEnum.kDensity : Return FluidDensity(.PStag1, .TStag1)
                 Case PipeOutputParameters.OUT_PIPE_RHO_O_OUT : Kind = ValueKindEnum.kDensity : Return FluidDensity(.PStag2, .TStag2)
                 Case PipeOutputParameters.OUT_PIPE_RHO_O_AVG : Kind = ValueKindEnum.kDensity : Return FluidDensity((.PStag1 + .PStag2) / 2, .TStag1)
-                Case PipeOutputParameters.OUT_PIPE_MU_IN, PipeOutputParameters.OUT_PIPE_MU_OUT, PipeOutputParameters.OUT_PIPE_MU_AVG : Kind = ValueKindEnum.kViscosity : Return .Mu
+                'the viscosity at the inlet's stagnation state (.Mu), at the outlet's and at their average
+                Case PipeOutputParameters.OUT_PIPE_MU_IN : Kind = ValueKindEnum.kViscosity : Return .Mu
+                Case PipeOutputParameters.OUT_PIPE_MU_OUT : Kind = ValueKindEnum.kViscosity : Return GasViscosity(.TStag2, .PStag2)
+                Case PipeOutputParameters.OUT_PIPE_MU_AVG : Kind = ValueKindEnum.kViscosity : Return GasViscosity((.TStag1 + .TStag2) / 2, (.PStag1 + .PStag2) / 2)
                 Case PipeOutputParameters.OUT_PIPE_CP_IN, PipeOutputParameters.OUT_PIPE_CP_OUT, PipeOutputParameters.OUT_PIPE_CP_AVG : Kind = ValueKindEnum.kSpecificHeat : Return Cp
                 Case PipeOutputParameters.OUT_PIPE_A_IN : Kind = ValueKindEnum.kVelocity : Return .Sonic1
                 Case PipeOutputParameters.OUT_PIPE_A_OUT : Kind = ValueKindEnum.kVelocity : Return .Sonic2
@@ -167,7 +170,10 @@ Partial Module SolveMod
                 Case PipeOutputParameters.OUT_PIPE_MACH_OUT : Return .Mach2
                 Case PipeOutputParameters.OUT_PIPE_MACH_AVG : Return (.Mach1 + .Mach2) / 2
                 Case PipeOutputParameters.OUT_PIPE_FF : Return .Ff
-                Case PipeOutputParameters.OUT_PIPE_RN_IN, PipeOutputParameters.OUT_PIPE_RN_OUT, PipeOutputParameters.OUT_PIPE_RN_AVG : Return .Re
+                'mdot D / (A mu) with the viscosity of the same end
+                Case PipeOutputParameters.OUT_PIPE_RN_IN : Return .Re
+                Case PipeOutputParameters.OUT_PIPE_RN_OUT : Return SafeDiv(.Re * .Mu, GasViscosity(.TStag2, .PStag2))
+                Case PipeOutputParameters.OUT_PIPE_RN_AVG : Return SafeDiv(.Re * .Mu, GasViscosity((.TStag1 + .TStag2) / 2, (.PStag1 + .PStag2) / 2))
                 Case PipeOutputParameters.OUT_PIPE_Z_IN : Return GasZ(.PStatic1, .TStatic1)
                 Case PipeOutputParameters.OUT_PIPE_Z_OUT : Return GasZ(.PStatic2, .TStatic2)
                 Case PipeOutputParameters.OUT_PIPE_Z_AVG : Return GasZ((.PStatic1 + .PStatic2) / 2, (.TStatic1 + .TStatic2) / 2)

@@ -1319,6 +1319,45 @@ Public Class GraphOutputTests
         End Using
     End Sub
 
+    ' Methane of the internal database (Constant Z 0.96, picked in System Properties) through the
+    ' convective pipe of SolverTests.HeatTransferTableShowsTheWallTemperatures (250 ft x 0.1 ft, 42
+    ' psia at 150 deg. F to 37 psia, to 35 deg. F through 1.48681 hr-ft-R/Btu per ft). Hand, at the
+    ' run's flow of 0.085677 lbm/s and cp 0.56476 Btu/lbm-R at 338.71 K (Cengel and Boles' methane
+    ' polynomial): T0 out = 494.67 + 115 exp(-250 / (3600 x 1.48681 mdot cp)) = 538.47 R (78.80
+    ' deg. F); methane's viscosity there (Chapman-Enskog with Neufeld's collision integral, 3.758
+    ' A, 148.6 K) 1.11587E-5 Pa-s = 0.026994 lbm/hr-ft, at the average 574.07 R 0.028483, and
+    ' Re out = 4 mdot / (pi D mu) = 145480. (Out and Avg gave the inlet's 0.02991 and 131300.)
+    <Fact>
+    Public Sub ViscosityAndReynoldsNumberOutAreTheCooledOutlets()
+        SolverTests.RunHeatTransferPipe(Sub(f) SolverTests.SetConvectiveGrid(f, {"5", "26", "0.15", "", "", "3"}))
+        Dialogs.Answer(Of SystemPropertiesForm_Arrow)(Sub(f)
+                                                          f.OPT_Database_RENVEVIAStandard.Checked = True
+                                                          f.LVW_AvailableFluids.Items.Cast(Of ListViewItem)().Single(Function(i) i.Text = "Methane").Selected = True
+                                                          f.BTN_Add.PerformClick()
+                                                          f.CMB_EquationOfState.SelectedIndex = f.CMB_EquationOfState.AFTListGetIndex(StateModelEnum.StateModelZConstant)
+                                                          f.TXT_Z.Text = "0.96"
+                                                          f.BTN_OK.PerformClick()
+                                                      End Sub)
+        Dialogs.AnswerMessage(DialogResult.Yes) ' air removed
+        Dialogs.Answer(Of GeneralOptionsForm)(Sub(g) g.BTN_OK.PerformClick()) ' the results cleared
+        Dialogs.AnswerMessage(DialogResult.Yes) ' the junctions take the methane
+        FORMMDI.MNU_AnalysisFluid()
+        Dialogs.Answer(Of OutputPreferenceForm)(Sub(f)
+                                                    OutputSummaryTests.PickColumns(f, "ot2", "Viscosity Outlet", "Viscosity Average", "Reynolds Number Outlet", "Temperature Stagnation Outlet")
+                                                    f.BTN_OK.PerformClick()
+                                                End Sub)
+        FORMMDI.MNU_AnalysisOutput()
+        FORMMDI.MNU_AnalysisRun()
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(PipeResults(1).Mdot, 0.085677 * 0.999, 0.085677 * 1.001)
+        Dim Grid As RENVEVIAGrid = FORMOutput.GRD_PipeOutput
+        Dim Near = Sub(Header As String, Hand As Double, Tol As Double) Assert.InRange(CDbl(Grid.TextMatrix(1, ColumnOf(Grid, Header))), Hand - Tol, Hand + Tol)
+        Near("T Stag. Out", 78.8, 0.1)
+        Near("Mu Out", 0.026994, 0.00008)
+        Near("Mu Avg", 0.028483, 0.00008)
+        Near("Reynolds # Out", 145480, 400)
+    End Sub
+
     ' A pipe without heat transfer has no wall, outer surface or ambient temperature: the pipe table
     ' shows N/A in those columns at its first fill, as a unit change and the Heat Transfer table do
     ' (it showed the not-applicable flag -9E+29 as a number).
