@@ -181,7 +181,7 @@ Partial Module SolveMod
                     Dim Low, High As Double
                     If Not Param.TextOnlyOutput And Objs.Length > 1 Then Find_MaxMin_AbsoluteValues_In_Array(Objs.Select(Function(i) Values(i)).ToArray(), Objs.GetUpperBound(0), High, Low)
                     For k As Integer = 1 To Objs.GetUpperBound(0)
-                        .set_TextMatrix((k - 1) * Steps.Length + 1 + s, c, If(Param.TextOnlyOutput, Texts(Objs(k)), OutputNumberText(Values(Objs(k)), Low, High)))
+                        .set_TextMatrix((k - 1) * Steps.Length + 1 + s, c, If(Param.TextOnlyOutput, Texts(Objs(k)), If(Values(Objs(k)) > GetSpecialOutputFlags(0, True), OutputNumberText(Values(Objs(k)), Low, High), GetSpecialOutputText(Values(Objs(k))))))
                     Next k
                 Next s
             Next c
