@@ -5,10 +5,12 @@ Imports System.Math
 
 Friend Class CPipeMaterial
 
-    ' Temperature-dependent properties of a material.
+    ' Temperature-dependent properties of a material, by the cases that use them: property 0 is
+    ' the density (Viscosity's case), 1 the conductivity (Density's), 2 the specific heat, 3 the
+    ' modulus of elasticity and 4 Poisson's ratio, as GetPipeMaterialPropertyText names them.
     Private Enum ePropertyTypes
-        TDependentProperty_Density = 0
-        TDependentProperty_Viscosity = 1
+        TDependentProperty_Viscosity = 0
+        TDependentProperty_Density = 1
         TDependentProperty_ThermalExp = 2
         TDependentProperty_HeatCapacity = 3
         TDependentProperty_Conductivity = 4
@@ -75,7 +77,7 @@ Friend Class CPipeMaterial
     Private mvarPhysPropVersion As Integer
 
     ''' <summary>
-    ''' Returns 1 for density and 0 for every other property.
+    ''' Returns 1 for the conductivity (property 1) and 0 for every other property.
     ''' </summary>
     Public Function InterpolatedColumn(ByRef propertyIndex As Integer) As Integer
         Select Case propertyIndex

@@ -96,6 +96,125 @@ Public Class DatabaseImportTests
         Assert.Equal("19.6 psia", Filled)
     End Sub
 
+    ' Database, Pipe Material: a new material "Trace Steel", 1 inch XXS (ID 0.599 in, wall 0.358 in),
+    ' Specify Physical Properties: density 7900 kg/m3 (493.18 lbm/ft3), conductivity 30, 28.5 and
+    ' 27 Btu/hr-ft-R at 0, 300 and 600 deg. F, Perform Curve Fit (a 30, b -0.005), OK; reopened, it
+    ' shows both. Pipe 1, 2 ft of it from 100 psia at 150 deg. F to 99.5 psia, convective to 35
+    ' deg. F through films of 500 Btu/hr-ft2-R inside and out and its wall from the Material
+    ' Database, its pipe weight calculated (sizing objective, no sizing). Hand: per ft R = 1/(500 pi
+    ' 0.049917) + ln(1.315/0.599)/(2 pi k) + 1/(500 pi 0.10958) = 0.012754 + 0.12515/k + 0.0058095
+    ' hr-ft-R/Btu, k = 30 - 0.005 T at the mean of the gas and the ambient (29.64, the wall 18.5%);
+    ' the flow of a perfect gas with friction (Colebrook, 0.0018 in) and that heat, integrated:
+    ' mdot = 0.094234 lbm/s and heat -1.7159 Btu/s, as by e-NTU: UA = 2 / (3600 R) = 0.024382
+    ' Btu/s-R, NTU = UA / (mdot cp) = 1.0782, Q = mdot cp (35 - 150) (1 - e^-NTU) = -1.7158 (-1.9082
+    ' with no wall). Weight 493.18 pi/4 (0.10958^2 - 0.049917^2) 2 = 7.3726 lbm.
+    <Fact>
+    Public Sub MaterialConductivityAndDensityReachThePipe()
+        Dim Shown As New List(Of String)
+        Dim Offered As New List(Of String)
+        Dialogs.Answer(Of MaterialEditForm)(
+            Sub(frm)
+                frm.TVW_Materials.SelectedNode = frm.TVW_Materials.Nodes(0)
+                Dialogs.Answer(Of MatNameForm)(
+                    Sub(f)
+                        For Each Box As Object() In {New Object() {f.TXT_Material, "Trace Steel"}, New Object() {f.TXT_Size, "1 inch"}, New Object() {f.TXT_Type, "XXS"},
+                                                     New Object() {f.TXT_InnerDiameter, "0.599"}, New Object() {f.TXT_WallThickness, "0.358"},
+                                                     New Object() {f.TXT_Roughness, "0.0018"}, New Object() {f.TXT_FrictionDescription, "Test data"}}
+                            CType(Box(0), TextBox).Text = CStr(Box(1))
+                        Next
+                        f.BTN_OK.PerformClick()
+                    End Sub)
+                Dialogs.Answer(Of CurveFitConfigurationForm)(
+                    Sub(f)
+                        f.TXT_MinTemp.Text = "0"
+                        f.TXT_MaxTemp.Text = "600"
+                        f.TXT_MaterialDensity.Text = "7900"
+                        Change_ComboBox_ListIndex(f.CMB_MaterialDensityUnits, "kg/m3", False, False, False)
+                        ' The table's tab: temperature (deg. F) and conductivity (Btu/hr-ft-R) from row 3.
+                        f.TAB_Data.SelectedTab = f.TAB_PumpData
+                        For Each Row As String() In {New String() {"3", "0", "30"}, New String() {"4", "300", "28.5"}, New String() {"5", "600", "27"}}
+                            For c As Integer = 1 To 2
+                                f.GRD_Data.StartEditing(CInt(Row(0)), c)
+                                f.GRD_Data.EditText = Row(c)
+                                f.GRD_Data.FinishEditing(True)
+                            Next
+                        Next
+                        f.BTN_PerformCurveFit.PerformClick()
+                        f.BTN_OK.PerformClick()
+                        If f.Visible Then f.BTN_Cancel.PerformClick()
+                    End Sub)
+                frm.BTN_New.PerformClick()
+                frm.TAB_Specs.SelectedTab = frm.TAB_PipeThermophysicalProperties
+                frm.BTN_SpecifyPhysicalProperties.PerformClick()
+                frm.BTN_OK.PerformClick()
+            End Sub)
+        FORMMDI.MNU_DatabaseMaterial()
+        Dialogs.Answer(Of MaterialEditForm)(
+            Sub(frm)
+                frm.TVW_Materials.SelectedNode = FindTreeNodeByText(frm.TVW_Materials, "Trace Steel")
+                For r As Integer = 0 To frm.GRD_PhysicalProperties.Rows - 1
+                    Shown.Add(frm.GRD_PhysicalProperties.TextMatrix(r, 0) & " " & frm.GRD_PhysicalProperties.TextMatrix(r, 1))
+                Next
+                frm.BTN_Cancel.PerformClick()
+            End Sub)
+        FORMMDI.MNU_DatabaseMaterial()
+        Assert.Equal({"Parameter RHO", "Units kg/m3", "a 7900", "Parameter K", "Units Btu/hr-ft-R", "a 30", "b -0.005"}, Shown.Take(7))
+        Assert.Contains(",0,kg/m3,1,1,7900,1,Btu/hr-ft-R,1,3,30,-0.005,", IO.File.ReadAllText(UserData_FileName))
+
+        BuildTwoPressureModel(100, 150, 2)
+        JctObj(JctIndexFromTag(2)).JPresKnown.Pressure = 99.5
+        ' Automatic sizing is a licensed module: the test starts behind its check.
+        FORMMDI.APS_ANS_SizingMode = aps_ans_sizingmodeEnum.aps_ans_sizingmodeNetwork
+        Dialogs.Answer(Of PipeForm)(
+            Sub(f)
+                Change_ComboBox_ListIndex(f.CMB_Material, "Trace Steel", False, False, False)
+                Change_ComboBox_ListIndex(f.CMB_Size, "1 inch", False, False, False)
+                Change_ComboBox_ListIndex(f.CMB_Type, "XXS", False, False, False)
+                f.OPT_IncludeCost_All.Checked = True
+                f.CMB_HeatTransferModel.SelectedIndex = f.CMB_HeatTransferModel.AFTListGetIndex(2)
+                f.TXT_TAmb.Text = "35"
+                Change_ComboBox_ListIndex(f.CMB_TAmbUnits, "deg. F", False, False, False)
+                Change_ComboBox_ListIndex(f.CMB_ConvectionCoefficientUnits, "Btu/hr-ft2-R", False, False, False)
+                With f.GRD_HeatTransfer
+                    .TextMatrix(1, 2) = "User Specified"
+                    .TextMatrix(1, 6) = "500"
+                    ' The wall's conductivity source picked from the list its cell offers.
+                    .StartEditing(2, 2)
+                    Dim Source As ComboBox = CType(.Editor, ComboBox)
+                    Offered.AddRange(Source.Items.Cast(Of Object).Select(Function(i) Source.GetItemText(i)))
+                    Source.SelectedIndex = Source.FindStringExact("Material Database")
+                    Source.DroppedDown = False
+                    .TextMatrix(6, 6) = "500"
+                End With
+                f.BTN_OK.PerformClick()
+            End Sub)
+        FORMWorkspace.WorkspacePipeIndex = 1
+        OpenSpecWindow()
+        Dim PageShown = Function() FORMSizingPanel.SplitContainerControl1.Panel1.Controls(0)
+        FORMMDI.SetActiveForm(FORMSizingPanel)
+        CType(PageShown(), SizingObjectiveUC).OPT_Obj_PipeWeight.Checked = True
+        For Page As Integer = 1 To 4
+            FORMSizingPanel.BTN_ButtonPanelRight.PerformClick()
+        Next
+        CType(PageShown(), SizingMethodUC).OPT_Optimize_CalculateCosts.Checked = True
+        ' 20 segments a pipe: in the default 2 the march of this cooled pipe fails at the small
+        ' flows the flow search tries first, and the pipe passes none.
+        Dialogs.Answer(Of SolutionControlForm)(Sub(f)
+                                                   f.OPT_SolutionMethod_LengthMachLimits.Checked = True
+                                                   f.TXT_LengthSegments.Text = "20"
+                                                   f.BTN_OK.PerformClick()
+                                               End Sub)
+        FORMMDI.MNU_AnalysisSolution()
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.Empty(Dialogs.Messages)
+        Assert.Equal({"Material Database", "User Specified"}, Offered)
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(PipeResults(1).Mdot, 0.094234 * 0.999, 0.094234 * 1.001)
+        Assert.InRange(PipeResults(1).Q, -1.7159 * 1.002, -1.7159 * 0.998)
+        Assert.Contains("Total of All Model Costs = 7.373  lbm", FORMOutput.LST_GeneralOutput.Items.Cast(Of Object).Select(Function(i) i.ToString()))
+    End Sub
+
     ' Database, Fluid, Add New Fluid: argon typed as a user would (viscosity in lbm/hr-ft by
     ' Sutherland's law and cp 0.12428 Btu/lbm-R at 0, 300 and 600 deg. F, molecular weight 39.948),
     ' fitted and OK'd, is listed with the fluid database's fluids in System Properties.
