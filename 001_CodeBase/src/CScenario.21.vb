@@ -905,8 +905,10 @@ Partial Friend Class CScenario
 
     ''' <summary>
     ''' Makes the scenario's database connections the connected databases: the program's own
-    ''' databases (1 to NumStaticDatabases) followed by a copy of each of the scenario's. Changed
-    ''' marks the model as changed (the connections were edited).
+    ''' databases (1 to NumStaticDatabases) followed by a copy of each of the scenario's, its file
+    ''' found by description in the database lists (the scenario keeps the name alone), and reads
+    ''' the materials, components and costs of them all again, as the Database Manager's Close
+    ''' does. Changed marks the model as changed (the connections were edited).
     ''' </summary>
     Public Sub SetUpDBConnections(ByVal Changed As Boolean)
         Dim I As Integer
@@ -918,8 +920,9 @@ Partial Friend Class CScenario
         For I = 1 To mvarNumScenarioDBConnects
             NumDatabases = NumDatabases + 1
             DatabaseObj(NumDatabases) = New CDatabaseObject
-            DatabaseObj(NumDatabases).ParseDBInfo(ScenarioDBObjs(I).BuildDBString, "")
+            DatabaseObj(NumDatabases).ParseDBInfo(ScenarioDBObjs(I).BuildDBString, GetDBFileName(ScenarioDBObjs(I).Description))
         Next I
+        RebuildIndexes()
         If Changed Then ModelSavedFlag = False
     End Sub
 

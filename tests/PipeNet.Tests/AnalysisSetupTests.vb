@@ -62,27 +62,10 @@ Public Class AnalysisSetupTests
             PipeObj(1).Size = .PipeSize(1).Name
             PipeObj(1).MaterialType = .PipeSize(1).PipeType(1).Name
         End With
-        ' The file as the cost database window saves it (RefersToName's commas as character 21).
-        Dim CostFile As String = TempFile("Costs.dat")
-        IO.File.WriteAllLines(CostFile, {"My Costs", "", "[GENERAL]", "DatabaseType=2", "MonetaryUnits=U.S. Dollars", "[PIPE COST DATA]",
-            "COSTGROUP=2,0," & String.Join(ChrW(21), PipeObj(1).Material, PipeObj(1).Size, PipeObj(1).MaterialType),
+        ConnectCostDatabase("[PIPE COST DATA]", "COSTGROUP=2,0," & String.Join(ChrW(21), PipeObj(1).Material, PipeObj(1).Size, PipeObj(1).MaterialType),
             "COSTITEM=10010310,0,3,-9999,-9999,1,0,Pipe,None,None,None,None,feet,None,None,None",
             "[COMPONENT COST DATA]", "COSTGROUP=1,4," & JunctionTypeText(4) & ChrW(21) & "Supply",
-            "COSTITEM=10010110,0,100,-9999,-9999,0,1,Supply,None,None,None,None,None,None,None,None"})
-        ' Listed as available for the local user database, as the cost database window lists one it
-        ' saves; with costs calculated the Database Manager shows it, and Add Connection connects it.
-        Dim Cost As CDatabaseObject.dbcategoryEnum = CDatabaseObject.dbcategoryEnum.dbcategoryCost
-        AddFilesToDatabaseLib(1, {"", CostFile}, {"", "My Costs"}, {Cost, Cost}, {"", COMPDATA.DatabaseObj(2).FileName}, {"", COMPDATA.DatabaseObj(2).Description})
-        FORMMDI.MNU_Analysis_CostCalc(optlevelEnum.optlevelCostReportOnly)
-        Dialogs.Answer(Of DatabaseManagerForm)(
-            Sub(frm)
-                Dim Node As TreeNode = frm.TVW_AvailableDB.Nodes.Find(CostFile, True)(0)
-                frm.TVW_AvailableDB.SelectedNode = Node
-                GetType(TreeView).GetMethod("OnNodeMouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm.TVW_AvailableDB, {New TreeNodeMouseClickEventArgs(Node, MouseButtons.Left, 1, 0, 0)})
-                frm.BTN_AddConnection.PerformClick()
-                frm.BTN_Close.PerformClick()
-            End Sub)
-        FORMMDI.MNU_DatabaseManager()
+            "COSTITEM=10010110,0,100,-9999,-9999,0,1,Supply,None,None,None,None,None,None,None,None")
         Dialogs.Answer(Of OptimizationControlForm)(Sub(frm) frm.BTN_OK.PerformClick())
         FORMMDI.MNU_AnalysisOptimization()
         CostSettings.CostLevel = 2
@@ -157,6 +140,65 @@ Public Class AnalysisSetupTests
         FORMMDI.MNU_AnalysisRun()
         Assert.Empty(Dialogs.Messages)
         Assert.Equal("Total of All Model Costs = 450  U.S. Dollars", FORMOutput.LST_GeneralOutput.Items.Cast(Of Object).Last().ToString())
+    End Sub
+
+    ' The sample model's two pipes (100 ft each) of the first material, size and type, priced by a
+    ' cost database (3 dollars a foot) that the Database Manager connects: the cost report totals
+    ' 3 x 200 = 600 dollars, and again after File, Save As (to another folder than the database's),
+    ' New and Open of the saved model.
+    <Fact>
+    Public Sub ReopenedModelIsPricedByItsConnectedCostDatabase()
+        Dialogs.AnswerFile(IO.Path.Combine(IO.Path.GetDirectoryName(GetType(MDI_Form).Assembly.Location), "Sample.aro"))
+        FORMMDI.MNU_FileOpenProject()
+        For P As Integer = 1 To 2
+            PipeObj(P).Material = PipeMaterialList(1).Name
+            PipeObj(P).Size = PipeMaterialList(1).PipeSize(1).Name
+            PipeObj(P).MaterialType = PipeMaterialList(1).PipeSize(1).PipeType(1).Name
+            PipeObj(P).OptimizeFlag = optlevelEnum.optlevelCostReportOnly
+        Next
+        ConnectCostDatabase("[PIPE COST DATA]", "COSTGROUP=2,0," & String.Join(ChrW(21), PipeObj(1).Material, PipeObj(1).Size, PipeObj(1).MaterialType),
+            "COSTITEM=10010310,0,3,-9999,-9999,1,0,Pipe,None,None,None,None,feet,None,None,None")
+        Dialogs.Answer(Of OptimizationControlForm)(Sub(frm)
+                                                       frm.OPT_Optimize_CalculateCosts.Checked = True
+                                                       frm.LST_Objectives.SetItemChecked(0, True) ' Material
+                                                       frm.BTN_OK.PerformClick()
+                                                   End Sub)
+        FORMMDI.MNU_AnalysisOptimization()
+        Dim Totals As New List(Of String)
+        FORMMDI.MNU_AnalysisRun()
+        Totals.Add(FORMOutput.LST_GeneralOutput.Items.Cast(Of Object).Last().ToString())
+        IO.Directory.CreateDirectory(TempFile("Models"))
+        Dim ModelFile As String = TempFile("Models/Priced.aro")
+        Dialogs.AnswerFile(ModelFile)
+        FORMMDI.MNU_FileSaveAs()
+        FORMMDI.MNU_FileNew()
+        Dialogs.AnswerFile(ModelFile)
+        FORMMDI.MNU_FileOpenProject()
+        FORMMDI.MNU_AnalysisRun()
+        Totals.Add(FORMOutput.LST_GeneralOutput.Items.Cast(Of Object).Last().ToString())
+        Assert.Empty(Dialogs.Messages)
+        Assert.Equal({"Total of All Model Costs = 600  U.S. Dollars", "Total of All Model Costs = 600  U.S. Dollars"}, Totals)
+    End Sub
+
+    ' The cost database "My Costs" holding Lines, written as the cost database window saves it
+    ' (RefersToName's commas as character 21), listed as available for the local user database, as
+    ' that window lists one it saves; with costs calculated the Database Manager shows it, and Add
+    ' Connection connects it.
+    Private Shared Sub ConnectCostDatabase(ByVal ParamArray Lines() As String)
+        Dim CostFile As String = TempFile("Costs.dat")
+        IO.File.WriteAllLines(CostFile, {"My Costs", "", "[GENERAL]", "DatabaseType=2", "MonetaryUnits=U.S. Dollars"}.Concat(Lines))
+        Dim Cost As CDatabaseObject.dbcategoryEnum = CDatabaseObject.dbcategoryEnum.dbcategoryCost
+        AddFilesToDatabaseLib(1, {"", CostFile}, {"", "My Costs"}, {Cost, Cost}, {"", COMPDATA.DatabaseObj(2).FileName}, {"", COMPDATA.DatabaseObj(2).Description})
+        FORMMDI.MNU_Analysis_CostCalc(optlevelEnum.optlevelCostReportOnly)
+        Dialogs.Answer(Of DatabaseManagerForm)(
+            Sub(frm)
+                Dim Node As TreeNode = frm.TVW_AvailableDB.Nodes.Find(CostFile, True)(0)
+                frm.TVW_AvailableDB.SelectedNode = Node
+                GetType(TreeView).GetMethod("OnNodeMouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm.TVW_AvailableDB, {New TreeNodeMouseClickEventArgs(Node, MouseButtons.Left, 1, 0, 0)})
+                frm.BTN_AddConnection.PerformClick()
+                frm.BTN_Close.PerformClick()
+            End Sub)
+        FORMMDI.MNU_DatabaseManager()
     End Sub
 
     ' Two connected cost databases price J1 (component "Supply"): "Cost A" at 100 dollars an item,
