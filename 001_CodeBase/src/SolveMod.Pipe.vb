@@ -120,11 +120,12 @@ Partial Module SolveMod
     ''' and the weight of the gas at the mean of its ends' densities. The marches (MarchSlopes) from
     ''' the inlet's Mach number (InletMach): in steps of the length segments (LengthSegments per
     ''' pipe, or steps of that length in LengthSegmentUnits; the Length March's halved within them
-    ''' to its accuracy), the Mach number methods in steps of the Mach number increment (MachSize)
-    ''' where it rises, each within the other's limit as the method names; the friction factor at
-    ''' each point's Reynolds number (PipeFf), each step's heat transfer at its start (PipeHeat). An
-    ''' isothermal pipe (heat transfer model 1) is marched in isothermal flow at its ambient
-    ''' temperature. WithLayers also gives the temperatures of the resistance grid.
+    ''' to its accuracy, and so the others' that fail where the Mach number falls), the Mach number
+    ''' methods in steps of the Mach number increment (MachSize) where it rises, each within the
+    ''' other's limit as the method names; the friction factor at each point's Reynolds number
+    ''' (PipeFf), each step's heat transfer at its start (PipeHeat). An isothermal pipe (heat
+    ''' transfer model 1) is marched in isothermal flow at its ambient temperature. WithLayers also
+    ''' gives the temperatures of the resistance grid.
     ''' </summary>
     Private Function PipeState(ByVal p As Integer, ByVal Mdot As Double, ByVal P0In As Double, ByVal T0In As Double, ByVal Reverse As Boolean, ByRef S As PipeStateInfo, Optional ByVal WithLayers As Boolean = False) As Boolean
         Dim C As MarchStepInfo
@@ -208,10 +209,13 @@ Partial Module SolveMod
                         Hi = M2To - M21
                     End If
                 End If
-                If PipeMethod = 3 Then
-                    'the Length March's steps in a segment: each halved until it agrees with two of half
-                    'its length (to 1E-8 in M^2), which it takes; a step past 1E-9 of the pipe that
-                    'reaches no agreement meets the sonic point before the pipe's end: it chokes
+                If Hi = 0 AndAlso PipeMethod <> 3 AndAlso MarchStep(C, False, H, X, M2, T0) Then Continue Do
+                If PipeMethod = 3 OrElse (Hi = 0 AndAlso N0 <= 0) Then
+                    'the Length March's steps in a segment, and the other marches' length step that fails
+                    'where the Mach number falls (too long for a strong heat transfer, not the sonic
+                    'point): each halved until it agrees with two of half its length (to 1E-8 in M^2),
+                    'which it takes; a step past 1E-9 of the pipe that reaches no agreement meets the
+                    'sonic point before the pipe's end: it chokes
                     H = Math.Min(H, HSub)
                     Do
                         X = X1 : M2 = M21 : T0 = T01 : XA = X1 : M2A = M21 : T0A = T01
@@ -222,7 +226,6 @@ Partial Module SolveMod
                     HSub = 2 * H
                     Continue Do
                 End If
-                If Hi = 0 AndAlso MarchStep(C, False, H, X, M2, T0) Then Continue Do
                 'near the sonic point: the step in M^2 that ends at the length limit
                 If Hi = 0 Then Hi = M2Lim - M21
                 Lo = 0

@@ -197,11 +197,8 @@ Public Class DatabaseImportTests
             FORMSizingPanel.BTN_ButtonPanelRight.PerformClick()
         Next
         CType(PageShown(), SizingMethodUC).OPT_Optimize_CalculateCosts.Checked = True
-        ' 20 segments a pipe: in the default 2 the march of this cooled pipe fails at the small
-        ' flows the flow search tries first, and the pipe passes none.
         Dialogs.Answer(Of SolutionControlForm)(Sub(f)
                                                    f.OPT_SolutionMethod_LengthMachLimits.Checked = True
-                                                   f.TXT_LengthSegments.Text = "20"
                                                    f.BTN_OK.PerformClick()
                                                End Sub)
         FORMMDI.MNU_AnalysisSolution()

@@ -745,4 +745,24 @@ Public Class SolverEntryTests
         Assert.InRange(Curve.Points(7).Values(0), 22.4167 * 0.995, 22.4167 * 1.005)
     End Sub
 
+    ' A cooled pipe, by the default Length March with Mach Number Limits in its 2 segments: 2 ft of
+    ' 0.599 in (A = 0.0019570 ft2), smooth, air from 100 psia at 150 deg. F (609.67 R) to 99.5 psia,
+    ' convection to 35 deg. F (494.67 R) through films of 500 Btu/hr-ft2-R and a wall of k 30 and
+    ' 0.358 in: per ft 1/(500 pi 0.049917) + ln(0.6575/0.2995)/(2 pi 30) + 1/(500 pi 0.10958) =
+    ' 0.022735 hr-ft-R/Btu. The flow search's first flows (about 0.009 lbm/s, 5.7 NTU a 1 ft
+    ' segment) are too strong for one RK4 step. Hand (1-D perfect-gas flow with friction, f by
+    ' Colebrook at each point's Re, and heat UA (Ta - T0), 4000 steps): mdot = 0.129296 lbm/s, heat
+    ' -1.94483 Btu/s (e-NTU the same).
+    <Fact>
+    Public Sub CooledPipeSolvesInTheDefaultSegments()
+        BuildTwoPressureModel(100, 150, 2, 0.599 / 12)
+        JctObj(JctIndexFromTag(2)).JPresKnown.Pressure = 99.5
+        SetPipeInWindow(1, Sub(f) SolverTests.SetConvectiveGrid(f, {"500", "30", "0.358", "", "", "500"}))
+
+        SolverTests.RunBy(Function(f) f.OPT_SolutionMethod_LengthMachLimits)
+
+        Assert.InRange(PipeResults(1).Mdot, 0.129296 * 0.999, 0.129296 * 1.001)
+        Assert.InRange(PipeResults(1).Q, -1.94483 * 1.002, -1.94483 * 0.998)
+    End Sub
+
 End Class
