@@ -169,15 +169,13 @@ Partial Module SolveMod
     ''' <summary>
     ''' Summary value V of junction j for ParamID at time step TimeStep of the transient output
     ''' file of its kind ObjType, as GetJctOutputVars takes a junction's: V for the last solution
-    ''' (TimeStep -1) or where the file doesn't hold the parameter. The junction is found in the
-    ''' file by its number alone: a summary's rows (one a scenario shown, with Selected Scenarios)
-    ''' are no places in the file.
+    ''' (TimeStep -1) or where the file doesn't hold the parameter (TransientStepValue finds the
+    ''' junction in the file by its number: a summary's rows, one a scenario shown with Selected
+    ''' Scenarios, are no places in the file).
     ''' </summary>
     Private Function SummaryStepValue(ByVal ObjType As TransObjTypeEnum, ByVal j As Integer, ByVal ParamID As Integer, ByVal TimeStep As Integer, ByVal V As Double) As Double
         If TimeStep < 0 Then Return V
-        If Not TransOutFile.FileIsOpen Then TransOutFile.OpenFile(False, -1, False)
-        If Not TransOutFile.HoldsParameter(ObjType, ParamID) Then Return V
-        Return TransientStepValue(ObjType, TransOutFile.GetObjIndexFromTag(ObjType, JctObj(j).Number), ParamID, TimeStep, V)
+        Return TransientStepValue(ObjType, j, ParamID, TimeStep, V)
     End Function
 
     ''' <summary>

@@ -299,13 +299,16 @@ Partial Module SolveMod
     End Function
 
     ''' <summary>
-    ''' Parameter ParamID of object ObjIndex at time step TimeStep of the transient output file, in
-    ''' solver units; Current when the file doesn't hold the parameter.
+    ''' Parameter ParamID of object ObjIndex (the pipe for a pipe's ObjType, else the junction) at
+    ''' time step TimeStep of the transient output file, in solver units; Current when the file
+    ''' doesn't hold the parameter. The object is found in the file by its number: another
+    ''' scenario's file (Selected Scenarios) need not hold it at its index in the model.
     ''' </summary>
     Friend Function TransientStepValue(ByVal ObjType As TransObjTypeEnum, ByVal ObjIndex As Integer, ByVal ParamID As Integer, ByVal TimeStep As Integer, ByVal Current As Double) As Double
         If Not TransOutFile.FileIsOpen Then TransOutFile.OpenFile(False, -1, False)
         If Not TransOutFile.HoldsParameter(ObjType, ParamID) Then Return Current
-        Return TransOutFile.GetSingleValue(ObjType, ObjIndex, ParamID, 0, TimeStep)
+        Dim Number As Integer = If(ObjType = TransObjTypeEnum.TransObjTypePipe, PipeObj(ObjIndex).Number, JctObj(ObjIndex).Number)
+        Return TransOutFile.GetSingleValue(ObjType, TransOutFile.GetObjIndexFromTag(ObjType, Number), ParamID, 0, TimeStep)
     End Function
 
     ''' <summary>

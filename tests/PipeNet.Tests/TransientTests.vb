@@ -666,6 +666,48 @@ Public Class TransientTests
         Assert.Empty(Dialogs.Messages)
     End Sub
 
+    ' The two-pressure model with a copy pasted beside it (P2, 2000 ft, J3 to J4) and its child
+    ' NoP1, which deletes J1, P1 and J2 (P2 first in its lists), each run as a time simulation (0
+    ' to 1 s in steps of 0.5 s), NoP1 current, both selected: P2's base row is read from the base's
+    ' file where P2 is (it was read at P2's place in NoP1, P1's in the base, with P1's flow). Hand
+    ' (laminar isothermal air, WorkspaceScenarioTests): 2.2002E-4 lbm/s at 2000 ft (P1, 1000 ft,
+    ' twice that).
+    <Fact>
+    Public Sub SelectedScenariosAfterTimeSimulationsFindEachPipeByItsNumber()
+        OutputData.Digits = 8
+        WorkspaceScenarioTests.ModelWithAChild("NoP1", 1, Sub()
+                                                              FORMMDI.MNU_EditSelectAll()
+                                                              FORMMDI.MNU_EditCopy()
+                                                              FORMMDI.MNU_EditPaste(WORKMOD.ProcessClipStrOffsetEnum.AvailableSpace)
+                                                              Dialogs.Answer(Of PipeForm)(Sub(f)
+                                                                                              f.TXT_Length.Text = "2000"
+                                                                                              f.BTN_OK.PerformClick()
+                                                                                          End Sub)
+                                                              FORMWorkspace.WorkspacePipeIndex = 2
+                                                              OpenSpecWindow()
+                                                              RunInStepsOf("0.5", AddressOf FORMMDI.MNU_AnalysisTime)
+                                                          End Sub)
+        For Each Tag As Integer In {0, 1, 2}
+            SelectObjectGraphics(If(Tag = 0, -1, JctIndexFromTag(Tag)))
+            FORMMDI.MNU_EditDelete()
+        Next
+        FORMMDI.MNU_AnalysisRun()
+
+        WorkspaceScenarioTests.ShowSelectedScenarios({"Base Scenario", "NoP1"})
+
+        Dim Pipes As RENVEVIAGrid = FORMOutput.GRD_PipeOutput
+        Dim Jcts As RENVEVIAGrid = FORMOutput.GRDLST_JunctionOutput(0)
+        Assert.Equal({"2 Base Scenario", "2 NoP1"}, Enumerable.Range(1, Pipes.Rows - 1).Select(Function(r) Pipes.TextMatrix(r, 0)))
+        Assert.Equal({"3 Base Scenario", "3 NoP1", "4 Base Scenario", "4 NoP1"}, Enumerable.Range(1, Jcts.Rows - 1).Select(Function(r) Jcts.TextMatrix(r, 0)))
+        For Each Grid As RENVEVIAGrid In {Pipes, Jcts}
+            Dim Flow As Integer = Enumerable.Range(1, Grid.Cols - 1).First(Function(c) Grid.TextMatrix(0, c).StartsWith("Mass Flow"))
+            For r As Integer = 1 To Grid.Rows - 1
+                Assert.InRange(CDbl(Grid.TextMatrix(r, Flow)), 0.00022002 * 0.995, 0.00022002 * 1.005)
+            Next
+        Next
+        Assert.Empty(Dialogs.Messages)
+    End Sub
+
     ''' <summary>Steps of TimeStep seconds to 1 s set in the Transient Control window that Menu opens, then Analysis, Run.</summary>
     Private Shared Sub RunInStepsOf(ByVal TimeStep As String, ByVal Menu As Action)
         Dialogs.Answer(Of TransientControlForm)(Sub(f)
