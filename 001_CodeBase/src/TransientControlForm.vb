@@ -59,6 +59,8 @@ Friend Class TransientControlForm
 			Steps = (StopSeconds - StartSeconds) / StepSeconds
 			.TotalTimeSteps = NearLong(Steps, NearRealNumbers(Steps, Math.Round(Steps)))
 		End With
+		' The output's times are shown in the decimals of the new time step.
+		OUTPUT.UpdateTimeFormatting()
 		FORMMDI(ChecklistEnum.checkListTransientControl) = True
 		ModelSavedFlag = False
 

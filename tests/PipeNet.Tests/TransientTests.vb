@@ -667,7 +667,7 @@ Public Class TransientTests
     End Sub
 
     ''' <summary>Steps of TimeStep seconds to 1 s set in the Transient Control window that Menu opens, then Analysis, Run.</summary>
-    Private Shared Sub RunInStepsOf(ByVal TimeStep As String, ByVal Menu As Action)
+    Friend Shared Sub RunInStepsOf(ByVal TimeStep As String, ByVal Menu As Action)
         Dialogs.Answer(Of TransientControlForm)(Sub(f)
                                                     f.TXT_StopTime.Text = "1"
                                                     f.TXT_TimeStep.Text = TimeStep

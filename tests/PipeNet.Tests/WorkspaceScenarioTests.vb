@@ -1030,4 +1030,46 @@ Public Class WorkspaceScenarioTests
         Assert.Empty(Pipes.Items)
     End Sub
 
+    ' A fixed 4 psid compressor J2 set in its window between J1 30 and J3 32 psia (pipes of 50 ft x
+    ' 0.1 ft, air at 68 deg. F) run in the base; the child made by Create Child, run and shown with
+    ' Selected Scenarios (the Output Control's OK sets the time format for the 1 s step then set),
+    ' then Analysis, Time Simulation in steps of 0.5 s to 1 s and Run: the compressor's transient
+    ' table reads 0, 0.5 and 1 s (the format was left whole: 0, 1, 1), headed as its summary, no
+    ' message, the base's flow at each step. Hand (isothermal pipes, Colebrook smooth, J2 28.9724 ->
+    ' 32.9724 psia heating the gas isentropically to 87.86 deg. F): 0.099226 lbm/s.
+    <Fact>
+    Public Sub ChildCompressorTransientTableReadsItsTimes()
+        XTSEnabled = True
+        Try
+            ModelWithAChild("Child", 1, Nothing, Sub()
+                                                     Dim j As Integer = SolverTests.BuildJunctionModel(JunctionTypeEnum.PUMP, 1)
+                                                     JctObj(JctIndexFromTag(1)).JPresKnown.Pressure = 30
+                                                     JctObj(JctIndexFromTag(3)).JPresKnown.Pressure = 32
+                                                     SolverTests.SetInWindow(Of PumpForm)(j, Sub(f)
+                                                                                                 f.OPT_Type_PressureRiseFixed.Checked = True
+                                                                                                 f.TXT_AssignedFlowPressure.Text = "4"
+                                                                                                 Change_ComboBox_ListIndex(f.CMB_FlowPressureUnits, "psid", False, False, False)
+                                                                                                 f.BTN_OK.PerformClick()
+                                                                                             End Sub)
+                                                     FORMMDI.MNU_AnalysisRun()
+                                                 End Sub)
+            FORMMDI.MNU_AnalysisRun()
+            ShowSelectedScenarios({"Base Scenario", "Child"})
+
+            TransientTests.RunInStepsOf("0.5", AddressOf FORMMDI.MNU_AnalysisTime)
+
+            Assert.Empty(Dialogs.Messages)
+            Dim Summary As RENVEVIAGrid = FORMOutput.GRDLST_Summary(OutputForm.summarygridEnum.summarygridPump)
+            Dim Trans As RENVEVIAGrid = FORMOutput.GRDLST_Summary(OutputForm.summarygridEnum.summarygridPumpTrans)
+            Assert.Equal({"0", "0.5", "1"}, Enumerable.Range(1, Trans.Rows - 1).Select(Function(r) Trans.TextMatrix(r, 0)))
+            Assert.Equal(Enumerable.Range(2, Summary.Cols - 2).Select(Function(c) Summary.TextMatrix(0, c)), Enumerable.Range(1, Trans.Cols - 1).Select(Function(c) Trans.TextMatrix(0, c)))
+            For r As Integer = 1 To 3
+                Assert.InRange(CDbl(Trans.TextMatrix(r, GraphOutputTests.ColumnOf(Trans, "Mass Flow"))), 0.099226 * 0.9995, 0.099226 * 1.0005)
+            Next
+        Finally
+            XTSEnabled = False
+            TransOutFile.CloseFile(False)
+        End Try
+    End Sub
+
 End Class
