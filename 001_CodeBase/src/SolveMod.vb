@@ -2036,14 +2036,14 @@ Module SolveMod
                         If ToShutOff > 0.01 * ShutOff And StepB - StepA > ToShutOff Then Damp = Math.Min(Damp, 0.5 * ToShutOff / (StepB - StepA))
                     End If
                 Next e
-                'a choked pipe's free outlet end goes at most half way to its inlet's pressure (its flow has no slope there, and reverses past it)
+                'a choked pipe's free end (its outlet, or its inlet that falls) goes at most half way to its other end's pressure (its flow has no slope there, and reverses past it)
                 For e = 1 To NumElems
                     If ElemKind(e) = 1 AndAlso ElemChoked(e) Then
                         Dim Up As Integer = If(Flow(e) >= 0, ElemFrom(e), ElemTo(e))
                         Dim Dn As Integer = ElemFrom(e) + ElemTo(e) - Up
                         Dim Gap As Double = NodeP(Up) - NodeP(Dn)
                         Dim Rise As Double = If(NodeEqn(Dn) > 0, dP(NodeEqn(Dn)), 0) - If(NodeEqn(Up) > 0, dP(NodeEqn(Up)), 0)
-                        If NodeEqn(Dn) > 0 And Gap > 0 And Rise > 0.5 * Gap Then Damp = Math.Min(Damp, 0.5 * Gap / Rise)
+                        If Gap > 0 And Rise > 0.5 * Gap Then Damp = Math.Min(Damp, 0.5 * Gap / Rise)
                     End If
                 Next e
                 'an imbalance outside the flow tolerance that changed sign without getting smaller swings

@@ -382,6 +382,40 @@ Public Class SolverTests
         Assert.InRange(JctResults(j).PStagOut, 14.699, 14.701)
     End Sub
 
+    ' Compressor J2, its curve typed in its curve window as flow (lbm/sec) against rise (psid): (0,
+    ' 6), (0.1, 5.6), (0.2, 4.4), (0.3, 2.4), (0.35, 1.1), fitted: 6 - 40 Q^2; J1 30 psia, J3 32
+    ' psia, both pipes 1 ft x 1 ft in their windows; run by the Length March with Mach Number
+    ' Limits (a new model's method). The pipes' stagnation losses are
+    ' negligible (Re 33000, f 0.02297: 2.6E-6 psid each), so the rise is 2.000005 psid: mdot =
+    ' sqrt((6 - 2.000005)/40) = 0.316228 lbm/s. The run went on without end: the nearly
+    ' lossless pipes choke at a small difference, and the compressor's inlet node, the free
+    ' upstream end of pipe 1 choked backwards, stepped past J1's pressure again and again.
+    <Fact>
+    Public Sub CompressorCurveBetweenShortWidePipesSolves()
+        Dim j As Integer = BuildJunctionModel(JunctionTypeEnum.PUMP, 1)
+        JctObj(JctIndexFromTag(1)).JPresKnown.Pressure = 30
+        JctObj(JctIndexFromTag(3)).JPresKnown.Pressure = 32
+        For p As Integer = 1 To 2
+            Dialogs.Answer(Of PipeForm)(Sub(f)
+                                            f.TXT_Length.Text = "1"
+                                            f.TXT_InnerDiameter.Text = "1"
+                                            f.BTN_OK.PerformClick()
+                                        End Sub)
+            FORMWorkspace.WorkspacePipeIndex = p
+            OpenSpecWindow()
+        Next
+        SolverEntryTests.SetCurveInWindow(Of PumpForm)(j, Sub(f)
+                                                            f.BTN_PumpConfig.PerformClick()
+                                                            f.BTN_OK.PerformClick()
+                                                        End Sub, {New String() {"0", "6"}, New String() {"0.1", "5.6"}, New String() {"0.2", "4.4"}, New String() {"0.3", "2.4"}, New String() {"0.35", "1.1"}})
+
+        RunBy(Function(f) f.OPT_SolutionMethod_LengthMachLimits)
+
+        Dim Grid As RENVEVIAGrid = FORMOutput.GRDLST_Summary(OutputForm.summarygridEnum.summarygridPump)
+        Assert.InRange(CDbl(Grid.TextMatrix(1, GraphOutputTests.ColumnOf(Grid, "Mass Flow"))), 0.316228 * 0.999, 0.316228 * 1.001)
+        Assert.InRange(PipeResults(2).Mdot, 0.316228 * 0.999, 0.316228 * 1.001)
+    End Sub
+
     ' Two compressors in parallel, each rising 3 - 100 q^2 psid (q lbm/sec) at its curve's speed,
     ' their speed controlled to hold the discharge at 17 psia stagnation; inlet 14.7 psia, outlet 16
     ' psia. Hand: pipe 1 drops 14.7 to 13.6139 psia and pipe 2, from 17 to 16 psia, carries the gas
