@@ -215,7 +215,7 @@ Partial Module SolveMod
                 Dim Low, High As Double
                 If NumObjs > 0 Then Find_MaxMin_AbsoluteValues_In_Array(Values, NumObjs, High, Low)
                 For r = 1 To NumObjs
-                    .set_TextMatrix(r, c, If(Values(r) > GetSpecialOutputFlags(0, True), OutputNumberText(Values(r), Low, High), GetSpecialOutputText(Values(r))))
+                    .set_TextMatrix(r, c, OutputNumberText(Values(r), Low, High))
                 Next r
             Next c
         End With

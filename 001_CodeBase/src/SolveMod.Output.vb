@@ -34,8 +34,12 @@ Partial Module SolveMod
         Next d
     End Sub
 
-    ''' <summary>The text of an output table's Value, in a column whose magnitudes run from Low to High.</summary>
+    ''' <summary>
+    ''' The text of an output table's Value, in a column whose magnitudes run from Low to High; a
+    ''' special marker (a value the model has no source for) as its text, e.g. N/A.
+    ''' </summary>
     Private Function OutputNumberText(ByVal Value As Double, ByVal Low As Double, ByVal High As Double) As String
+        If Value <= GetSpecialOutputFlags(0, True) Then Return GetSpecialOutputText(Value)
         ' Exponents or a decimal alignment other than the default one are the output number
         ' format's (FormattedNumber), on the column's smallest and largest magnitudes.
         If OutputData.Exponential <> 0 Or OutputData.DecAlign > 0 Then Return FormattedNumber(Value, Low, High, OutputData.Digits)
@@ -181,7 +185,7 @@ Partial Module SolveMod
                     Dim Low, High As Double
                     If Not Param.TextOnlyOutput And Objs.Length > 1 Then Find_MaxMin_AbsoluteValues_In_Array(Objs.Select(Function(i) Values(i)).ToArray(), Objs.GetUpperBound(0), High, Low)
                     For k As Integer = 1 To Objs.GetUpperBound(0)
-                        .set_TextMatrix((k - 1) * Steps.Length + 1 + s, c, If(Param.TextOnlyOutput, Texts(Objs(k)), If(Values(Objs(k)) > GetSpecialOutputFlags(0, True), OutputNumberText(Values(Objs(k)), Low, High), GetSpecialOutputText(Values(Objs(k))))))
+                        .set_TextMatrix((k - 1) * Steps.Length + 1 + s, c, If(Param.TextOnlyOutput, Texts(Objs(k)), OutputNumberText(Values(Objs(k)), Low, High)))
                     Next k
                 Next s
             Next c
