@@ -192,6 +192,9 @@ Partial Module SolveMod
                     H = If(C.Iso, C.TIso, T0 / (1 + (C.Gamma - 1) / 2 * M2))
                     Call PipeHeat(p, Mdot, T0, H, Pst, PipeFf(p, Mdot, H, Pst), C, S, 0, False)
                 End If
+                'a step with heat transfer to the ambient spans at most a quarter of the length that
+                'brings the gas 1 - 1/e of the way to the ambient's temperature, mdot cp / UA
+                If C.UA > 0 Then XLim = Math.Min(XLim, X + C.MCp / C.UA / 4)
                 Call MarchSlopes(C, X, M2, T0, N0, NT, Den)
                 If Den <= 0 Then Return False
                 H = XLim - X
@@ -213,13 +216,13 @@ Partial Module SolveMod
                 If PipeMethod = 3 OrElse (Hi = 0 AndAlso N0 <= 0) Then
                     'the Length March's steps in a segment, and the other marches' length step that fails
                     'where the Mach number falls (too long for a strong heat transfer, not the sonic
-                    'point): each halved until it agrees with two of half its length (to 1E-8 in M^2),
+                    'point): each halved until it agrees with two of half its length (to 1E-8 in M^2 and of T0),
                     'which it takes; a step past 1E-9 of the pipe that reaches no agreement meets the
                     'sonic point before the pipe's end: it chokes
                     H = Math.Min(H, HSub)
                     Do
                         X = X1 : M2 = M21 : T0 = T01 : XA = X1 : M2A = M21 : T0A = T01
-                        If MarchStep(C, False, H, XA, M2A, T0A) AndAlso MarchStep(C, False, H / 2, X, M2, T0) AndAlso MarchStep(C, False, H / 2, X, M2, T0) AndAlso Math.Abs(M2 - M2A) <= 0.00000001 Then Exit Do
+                        If MarchStep(C, False, H, XA, M2A, T0A) AndAlso MarchStep(C, False, H / 2, X, M2, T0) AndAlso MarchStep(C, False, H / 2, X, M2, T0) AndAlso Math.Abs(M2 - M2A) <= 0.00000001 AndAlso Math.Abs(T0 - T0A) <= 0.00000001 * T0 Then Exit Do
                         If H < 0.000000001 * L Then Return False
                         H = H / 2
                     Loop

@@ -765,4 +765,47 @@ Public Class SolverEntryTests
         Assert.InRange(PipeResults(1).Q, -1.94483 * 1.002, -1.94483 * 0.998)
     End Sub
 
+    ' Air from J1 (P1 psia, T1 deg. F) through pipe 1 of L x D ft, explicit f Ff and convection to
+    ' TAmb deg. F through Grid (SolverTests.SetConvectiveGrid), to J2 at P2 psia, run by the method Pick.
+    Private Shared Sub RunConvectivePipe(ByVal P1 As Single, ByVal T1 As Single, ByVal P2 As Single, ByVal L As Single, ByVal D As Single, ByVal Ff As String, ByVal Grid() As String, ByVal TAmb As String, ByVal Pick As Func(Of SolutionControlForm, RadioButton))
+        BuildTwoPressureModel(P1, T1, L, D)
+        JctObj(JctIndexFromTag(2)).JPresKnown.Pressure = P2
+        SetPipeInWindow(1, Sub(f)
+                               f.CMB_FrictionType.SelectedIndex = f.CMB_FrictionType.AFTListGetIndex(frictionModels.frictionExplicit)
+                               f.TXT_Friction.Text = Ff
+                               SolverTests.SetConvectiveGrid(f, Grid, TAmb)
+                           End Sub)
+        SolverTests.RunBy(Pick)
+    End Sub
+
+    ' A strongly cooled pipe by the default Length March with Mach Number Limits in its 2 segments:
+    ' air from 30 psia at 300 deg. F to 26 psia, 200 ft of 0.06 ft, f 0.02, convection to 32 deg. F
+    ' (491.67 R) through films of 15 and 20 Btu/hr-ft2-R and a wall of k 26 and 0.1 in: per ft
+    ' 1/(15 pi 0.06) + ln(0.038333/0.03)/(2 pi 26) + 1/(20 pi 0.076667) = 0.56277 hr-ft-R/Btu, 8
+    ' NTU a segment. Hand (1-D perfect-gas flow with friction and heat UA (Ta - T0), RK4 in 4000
+    ' steps): mdot = 0.0257568 lbm/s, T0 out the ambient's, heat -1.65645 Btu/s, its end at 26 psia.
+    <Fact>
+    Public Sub StronglyCooledPipeReachesItsAmbientInTheDefaultSegments()
+        RunConvectivePipe(30, 300, 26, 200, 0.06, "0.02", {"15", "26", "0.1", "", "", "20"}, "32", Function(f) f.OPT_SolutionMethod_LengthMachLimits)
+
+        Assert.InRange(PipeResults(1).Mdot, 0.0257568 * 0.9999, 0.0257568 * 1.0001)
+        Assert.InRange(PipeResults(1).TStag2, 491.66, 491.68)
+        Assert.InRange(PipeResults(1).Q, -1.65645 * 1.0001, -1.65645 * 0.9999)
+        Assert.InRange(PipeResults(1).PStag2, 25.9999, 26.0001)
+    End Sub
+
+    ' A heated pipe by the Mach Number March: air from 35 psia at 60 deg. F to 30 psia, 150 ft of
+    ' 0.08 ft, f 0.018, convection to 400 deg. F through films of 8 and 12 Btu/hr-ft2-R and a wall
+    ' of k 26 and 0.12 in (0.76398 hr-ft-R/Btu per ft, 3.65 NTU), its Mach number rising from
+    ' 0.0611 to 0.0915 in three increments of 0.01. Hand as above: mdot = 0.0622583 lbm/s, T0 out
+    ' 850.838 R (391.168 deg. F), heat 4.94762 Btu/s.
+    <Fact>
+    Public Sub HeatedPipeMarchesInMachNumberStepsToItsHandTemperature()
+        RunConvectivePipe(35, 60, 30, 150, 0.08, "0.018", {"8", "26", "0.12", "", "", "12"}, "400", Function(f) f.OPT_SolutionMethod_MachMarch)
+
+        Assert.InRange(PipeResults(1).Mdot, 0.0622583 * 0.9999, 0.0622583 * 1.0001)
+        Assert.InRange(PipeResults(1).TStag2, 850.83 - 0.02, 850.84 + 0.02)
+        Assert.InRange(PipeResults(1).Q, 4.94762 * 0.9999, 4.94762 * 1.0001)
+    End Sub
+
 End Class

@@ -782,12 +782,12 @@ Public Class SolverTests
         Assert.InRange(PipeResults(1).Q, -1.0424 * 1.002, -1.0424 * 0.998)
     End Sub
 
-    ' Pipe 1's window, convective heat transfer to 35 deg. F: the interior film's source and its
+    ' Pipe 1's window, convective heat transfer to TAmb deg. F: the interior film's source and its
     ' coefficient, the wall's conductivity and thickness, insulation #1's (applied when given) and
     ' the exterior coefficient, in Btu/hr-ft2-R, Btu/hr-ft-R and inches.
-    Friend Shared Sub SetConvectiveGrid(ByVal f As PipeForm, ByVal Data() As String)
+    Friend Shared Sub SetConvectiveGrid(ByVal f As PipeForm, ByVal Data() As String, Optional ByVal TAmb As String = "35")
         f.CMB_HeatTransferModel.SelectedIndex = f.CMB_HeatTransferModel.AFTListGetIndex(2)
-        f.TXT_TAmb.Text = "35"
+        f.TXT_TAmb.Text = TAmb
         Change_ComboBox_ListIndex(f.CMB_TAmbUnits, "deg. F", False, False, False)
         Change_ComboBox_ListIndex(f.CMB_ConvectionCoefficientUnits, "Btu/hr-ft2-R", False, False, False)
         Change_ComboBox_ListIndex(f.CMB_ConductivityUnits, "Btu/hr-ft-R", False, False, False)
