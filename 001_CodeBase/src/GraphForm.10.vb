@@ -24,7 +24,7 @@ Partial Friend Class GraphForm
             ' Frame files are named prefix-000000.bmp upward. The six-digit padding keeps the
             ' sorted file list in WriteAVI in capture order: frame 12 becomes "-000012" and sorts
             ' before frame 100, "-000100".
-            image.Save(My.Computer.FileSystem.SpecialDirectories.Temp & "\AFTBitmaps\" & AnimationBitmapPrefix & "-" & Format(AnimationBitmapCount, "000000") & ".bmp")
+            image.Save(IO.Path.Combine(My.Computer.FileSystem.SpecialDirectories.Temp, "AFTBitmaps", AnimationBitmapPrefix & "-" & Format(AnimationBitmapCount, "000000") & ".bmp"))
             ' The count only advances after a save succeeds, so a failed frame leaves no gap in
             ' the numbering.
             AnimationBitmapCount = AnimationBitmapCount + 1
@@ -130,7 +130,7 @@ Partial Friend Class GraphForm
 
             ' An empty match list makes FileList(0) throw. The catch below then shows the
             ' exception and returns False.
-            Dim FileList() As String = System.IO.Directory.GetFiles(My.Computer.FileSystem.SpecialDirectories.Temp & "\AFTBitmaps", AnimationBitmapPrefix & "*.*")
+            Dim FileList() As String = System.IO.Directory.GetFiles(IO.Path.Combine(My.Computer.FileSystem.SpecialDirectories.Temp, "AFTBitmaps"), AnimationBitmapPrefix & "*.*")
             ' Sorting the names gives capture order only because Saveimage zero-pads the frame
             ' number to a fixed width.
             Array.Sort(FileList)

@@ -358,16 +358,23 @@ Partial Friend Class GraphForm
     End Sub
 
     ''' <summary>
-    ''' Saves the graph as the next numbered picture of the recording.
+    ''' Saves the graph, drawn anew at the step it shows, as the next numbered picture of the
+    ''' recording.
     ''' </summary>
     Private Sub RecordAnimationFrame()
-        Try
-            AnimationBitmapCount += 1
-            Dim img As System.Drawing.Image = GraphGetImage(System.Drawing.Imaging.ImageFormat.Png)
-            img.Save(AnimationBitmapPrefix & AnimationBitmapCount.ToString("00000") & ".png", System.Drawing.Imaging.ImageFormat.Png)
-        Catch ex As Exception
-            WriteLog(ex)
-        End Try
+        Invalidate(True)
+        PaintNow(Me)
+        Saveimage()
+    End Sub
+
+    ''' <summary>
+    ''' Draws a control and all the controls in it now, before the screen is copied.
+    ''' </summary>
+    Private Shared Sub PaintNow(ByVal c As Control)
+        c.Update()
+        For Each child As Control In c.Controls
+            PaintNow(child)
+        Next
     End Sub
 
     Private Sub BTN_Play_Click(ByVal sender As Object, ByVal e As EventArgs) Handles BTN_Play.Click
@@ -401,15 +408,21 @@ Partial Friend Class GraphForm
     End Sub
 
     ''' <summary>
-    ''' Turns recording on or off. When turned on, the pictures of each step are saved as
-    ''' numbered PNG files beside the model, named after the graph.
+    ''' Turns recording on or off. When turned on, the pictures of the step shown and of each step
+    ''' played after it are saved as the numbered pictures of this recording; when turned off,
+    ''' they are written as an AVI movie under the name the user gives.
     ''' </summary>
     Friend Sub BTN_Record_Click(ByVal sender As Object, ByVal e As EventArgs) Handles BTN_Record.Click
         RecordAnimation = Not RecordAnimation
         If RecordAnimation Then
-            Dim folder As String = IO.Path.GetTempPath()
-            AnimationBitmapPrefix = IO.Path.Combine(folder, "GraphAnimation_")
+            AnimationBitmapPrefix = "GraphAnimation" & Now.Ticks
             AnimationBitmapCount = 0
+            RecordAnimationFrame()
+        Else
+            Dim dlg As New SaveFileDialog
+            dlg.Filter = "AVI Movie (*.avi)|*.avi"
+            dlg.FileName = CommonFiles.ReturnValid(Me.GraphHeader.Text).Replace(" ", "")
+            If dlg.ShowDialog = DialogResult.OK Then WriteAVI(dlg.FileName)
         End If
         BTN_Record.BackColor = If(RecordAnimation, Color.MistyRose, SystemColors.Control)
     End Sub

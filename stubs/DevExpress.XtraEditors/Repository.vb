@@ -388,14 +388,20 @@ Namespace DevExpress.XtraEditors.Repository
             RaiseEvent ValueChanged(sender, EventArgs.Empty)
         End Sub
 
+        ''' <summary>An editor that follows these settings, later changes too, until it is disposed.</summary>
         Friend Overrides Function CreateEditor() As Control
             Dim t As New TrackBarControl
             t.Properties.Name = Name
-            t.Properties.Minimum = Minimum
-            t.Properties.Maximum = Maximum
-            t.Properties.SmallChange = SmallChange
-            t.Properties.LargeChange = LargeChange
-            t.Properties.TickFrequency = TickFrequency
+            Dim follow As EventHandler = Sub(s, e)
+                                             t.Properties.Minimum = Minimum
+                                             t.Properties.Maximum = Maximum
+                                             t.Properties.SmallChange = SmallChange
+                                             t.Properties.LargeChange = LargeChange
+                                             t.Properties.TickFrequency = TickFrequency
+                                         End Sub
+            follow(Me, EventArgs.Empty)
+            AddHandler PropertiesChanged, follow
+            AddHandler t.Disposed, Sub(s, e) RemoveHandler PropertiesChanged, follow
             Return t
         End Function
     End Class

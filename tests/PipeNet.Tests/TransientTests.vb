@@ -124,10 +124,10 @@ Public Class TransientTests
         Next
     End Sub
 
-    <Fact>
-    Public Sub AnimatedProfileStepsThroughTheWrittenPressures()
+    ''' <summary>The falling-pressure model run from 0 to 1 s, then Graph Results: its pipe's profile animated from the output file.</summary>
+    Private Shared Sub ShowAnimatedProfile(ByVal TimeStep As Single, ByVal Frequency As Integer)
         BuildFallingPressureModel()
-        SetTimes(0.1, 2)
+        SetTimes(TimeStep, Frequency)
         FORMMDI.MNU_AnalysisRun()
         FORMMDI.SetActiveForm(FormGraphTabber)
         FORMMDIControls.tabTop.SelectedTabPage = FORMMDIControls.tbGraphList
@@ -139,6 +139,11 @@ Public Class TransientTests
             Assert.Equal("", .lbl_Error.Text)
         End With
         Assert.Empty(Dialogs.Messages)
+    End Sub
+
+    <Fact>
+    Public Sub AnimatedProfileStepsThroughTheWrittenPressures()
+        ShowAnimatedProfile(0.1, 2)
         ' The animated curve is the first: the static pressure along the pipe (dynamic pressure
         ' below 0.001 psi), the upstream end at 20 - 4 t psia and the downstream end at 14.7 psia.
         Dim Pressures = Function() FORMGraph.GRA_Data.Series(0).Points.Cast(Of DevExpress.XtraCharts.SeriesPoint)().Select(Function(p) p.Values(0)).ToArray()
@@ -150,6 +155,51 @@ Public Class TransientTests
         FORMGraph.sld_AnimateTime.Value = FORMGraph.sld_AnimateTime.Maximum
         Assert.Equal(5, FORMGraph.sld_AnimateTime.Maximum)
         Assert.Equal({16.0, 14.7}, Pressures(), New ToleranceComparer)
+    End Sub
+
+    ' Record, Play to the end at the fastest speed, Record again, the movie saved as Profile.avi:
+    ' one frame for each written step, 0 to 1 s by 0.25 s, each of its own step (its curve, 20 -
+    ' 4 t psia upstream, and its time label), read back from the AVI's chunks.
+    <Fact>
+    Public Sub RecordWritesAMovieOfEveryStep()
+        ShowAnimatedProfile(0.25, 1)
+        FORMGraph.sld_AnimateSpeed.Value = FORMGraph.sld_AnimateSpeed.Maximum
+        FORMGraph.BTN_Record.PerformClick()
+        FORMGraph.BTN_Play.PerformClick()
+        While FORMGraph.AnimationMode = AnimationModeEnum.AnimationModePlay
+            Application.DoEvents()
+        End While
+        Dim Movie As String = TempFile("Profile.avi")
+        Dialogs.AnswerFile(Movie)
+        FORMGraph.BTN_Record.PerformClick()
+        Assert.Empty(Dialogs.Messages)
+        Dim Avi As Byte() = IO.File.ReadAllBytes(Movie)
+        Dim Frames As New List(Of String)
+        Dim At As Integer = 12
+        While At < Avi.Length
+            Dim Size As Integer = BitConverter.ToInt32(Avi, At + 4)
+            Select Case System.Text.Encoding.ASCII.GetString(Avi, At, 4)
+                Case "LIST" : If System.Text.Encoding.ASCII.GetString(Avi, At + 8, 4) = "movi" Then Size = 4
+                Case "00db" : Frames.Add(Convert.ToBase64String(Avi, At + 8, Size))
+            End Select
+            At += 8 + Size + (Size And 1)
+        End While
+        ' The main header's frame count, then the frames, all different.
+        Assert.Equal(5, BitConverter.ToInt32(Avi, 48))
+        Assert.Equal(5, Frames.Distinct().Count())
+    End Sub
+
+    ' The graph's Default Speed: the middle of the speed slider's 0-100 range, 50 (a step every
+    ' 10 + 50 x (100 - 50) = 2510 ms), held through Next Step; the tiler's speed bar, which
+    ' mirrors it, reaches the slider's 100.
+    <Fact>
+    Public Sub DefaultSpeedHoldsThroughTheSteps()
+        ShowAnimatedProfile(0.25, 1)
+        FORMGraph.BTN_DefaultSpeed.PerformClick()
+        FORMGraph.BTN_NextStep.PerformClick()
+        Assert.Equal(50, FORMGraph.sld_AnimateSpeed.Value)
+        FORMGraph.docGraphTiler.tbSpeed.EditValue = 100
+        Assert.Equal(100, FORMGraph.sld_AnimateSpeed.Value)
     End Sub
 
     ''' <summary>The mass flows (or Param) of pipe PipeTag at the written steps (from 1), read back as the graphs read them.</summary>
