@@ -124,6 +124,19 @@ Partial Module SolveMod
             End If
         End With
         Call ShowChokingAndHeatTransfer()
+        ' A goal the goal seek did not reach is a warning, on which F2 in the output window offers
+        ' other goal seek parameters.
+        FORMOutput.GSCWarning = False
+        If FORMMDI.gscAccess = gscAccessEnum.gscAccessUse Then
+            Dim GoalMsg As String = ""
+            For i As Integer = 1 To GSCManager.NumGoals
+                If GSCManager.GoalObj(i).Apply AndAlso Not GSCManager.GoalObj(i).CheckGoalResult(GoalMsg) Then
+                    FORMOutput.LST_GeneralWarnings.Items.Add("***" & LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "WARNING") & "*** " & GoalMsg)
+                    FORMOutput.WarningLevel = 3
+                    FORMOutput.GSCWarning = True
+                End If
+            Next i
+        End If
         INPUTMOD.SetGeneralToTab(3)
         INPUTMOD.SetPipeGridToTab(3)
         ' The panels shown again share the window's height, as after a resize.

@@ -387,6 +387,8 @@ Module SolveMod
         Call SolveNetwork(ShowProgress)
         If SolverError <> SolverErrorEnum.NO_ERRORS Then Exit Sub
         Call StoreResults()
+        ' Goal seek's variables take their bounds in solver units before the optimiser is set up from them.
+        If OptimizationUse = OptimizationUseEnum.OptimizationUseGSC Then GSCManager.SetupBoundsSolver()
         Call InitializeDOT()
         If GetNumDesignVariables() = 0 Then Exit Sub
         ' The starting design's objective and feasibility, for the cost report.
@@ -1381,6 +1383,8 @@ Module SolveMod
                 RhoUp = FluidDensity(PbF / 144, Tup)
                 Mdot = -A * Math.Sqrt(2 * RhoUp * GC * (PbF - PaF) / ElemK(e))
             End If
+            'a loss so small that it passes more than a check valve of K 0 would is that valve's steep line
+            If Not ElemLaw(e) AndAlso Math.Abs(Mdot) > CV_CONDUCTANCE * Math.Abs(Pa - Pb) Then Mdot = CV_CONDUCTANCE * (Pa - Pb)
             'a check valve (unless its special condition holds it open) is held open or closed as a relief valve; these pressures call for closed against its direction
             If JctObj(ElemObj(e)).JctType = JunctionTypeEnum.CHECK_VALVE AndAlso JctObj(ElemObj(e)).SpecialConditionSolver <> 2 Then
                 ElemState(e) = If(Mdot < 0, 1, 0)

@@ -909,7 +909,7 @@ Public Class JobTests
     ''' Assigned pressures J1 (P1 psia) and J3 (P3 psia), both at TdegF, joined through junction J2
     ''' of type Mid by pipes 1 and 2 (LengthFt long, IDFt across); the working fluid is air.
     ''' </summary>
-    Private Shared Function BuildLine(ByVal Mid As JunctionTypeEnum, ByVal P1 As Single, ByVal TdegF As Single, ByVal P3 As Single, ByVal LengthFt As Single, ByVal IDFt As Single) As Integer
+    Private Shared Function BuildLine(ByVal Mid As JunctionTypeEnum, ByVal P1 As Single, ByVal TdegF As Single, ByVal P3 As Single, ByVal LengthFt As Single, ByVal IDFt As Single, Optional ByVal Length2Ft As Single = 0, Optional ByVal ID2Ft As Single = 0) As Integer
         Dim Api As New AFTAPI.AFTAPIService
         For k As Integer = 1 To 3
             Assert.Equal("", Api.AFTAPIAddJctByCoords(If(k = 2, Mid, JunctionTypeEnum.PRESSURE_KNOWN), k, 100 + 200 * (k - 1), 100))
@@ -924,7 +924,7 @@ Public Class JobTests
         Next
         For p As Integer = 1 To 2
             With PipeObj(PipeIndexFromTag(p))
-                .LengthUnits = "feet" : .AddLengthSegment(LengthFt) : .IDUnits = "feet" : .ID = IDFt : .IsPipeDefined(True)
+                .LengthUnits = "feet" : .AddLengthSegment(If(p = 2 And Length2Ft > 0, Length2Ft, LengthFt)) : .IDUnits = "feet" : .ID = If(p = 2 And ID2Ft > 0, ID2Ft, IDFt) : .IsPipeDefined(True)
             End With
         Next
         ReDim SystemData.ProjectFluid(1)
@@ -1073,26 +1073,41 @@ Public Class JobTests
     End Function
 
     ''' <summary>
+    ''' Goal seek as the Goal Seek & Control manager sets it: a new variable (the first assigned
+    ''' pressure's pressure, or valve J's Loss Value) with the bounds typed in Bounds (lower, upper)
+    ''' and a goal of Goal lbm/sec in pipe 2, applied; then Analysis > Run.
+    ''' </summary>
+    Private Shared Sub RunGoalSeek(ByVal J As Integer, ByVal Goal As String, ParamArray Bounds() As String)
+        FORMMDI.gscAccess = gscAccessEnum.gscAccessUse
+        Dialogs.Answer(Of GSCForm)(
+            Sub(f)
+                f.BTN_NewVariable.PerformClick()
+                If J > 0 Then
+                    f.GRD_Variables.TextMatrix(1, 3) = JunctionTypeText(JunctionTypeEnum.VALVE)
+                    f.GRD_Variables.TextMatrix(1, 4) = JctObj(J).NumberAndName(True, 1, False)
+                    f.GRD_Variables.TextMatrix(1, 5) = "Loss Value"
+                End If
+                For b As Integer = 0 To Bounds.Length - 1
+                    f.GRD_Variables.TextMatrix(1, 7 + b) = Bounds(b)
+                Next
+                f.TAB_Specs.SelectedTab = f.TAB_Goals
+                f.BTN_NewGoal.PerformClick()
+                f.GRD_Goals.TextMatrix(1, 6) = Goal
+                f.GRD_Goals.TextMatrix(1, 7) = "lbm/sec"
+                f.GRD_Goals.TextMatrix(1, 8) = PipeObj(2).NumberAndName(True, 1, False)
+                f.BTN_OK.PerformClick()
+            End Sub)
+        FORMMDI.MNU_AnalysisGSC()
+        FORMMDI.MNU_AnalysisRun()
+    End Sub
+
+    ''' <summary>
     ''' The valve line of BuildValveLine with goal seek on the valve's Loss Value for 0.06 lbm/s in
     ''' pipe 2, run. Returns the valve's index.
     ''' </summary>
     Private Shared Function SeekValveLossValue(ByVal Loss As Func(Of ValveForm, RadioButton), ByVal Value As String) As Integer
         Dim J As Integer = BuildValveLine(Loss, Value)
-        FORMMDI.gscAccess = gscAccessEnum.gscAccessUse
-        Dialogs.Answer(Of GSCForm)(
-            Sub(f)
-                f.BTN_NewVariable.PerformClick()
-                f.GRD_Variables.TextMatrix(1, 3) = JunctionTypeText(JunctionTypeEnum.VALVE)
-                f.GRD_Variables.TextMatrix(1, 4) = JctObj(J).NumberAndName(True, 1, False)
-                f.GRD_Variables.TextMatrix(1, 5) = "Loss Value"
-                f.TAB_Specs.SelectedTab = f.TAB_Goals
-                f.BTN_NewGoal.PerformClick()
-                f.GRD_Goals.TextMatrix(1, 6) = "0.06"
-                f.GRD_Goals.TextMatrix(1, 7) = "lbm/sec"
-                f.BTN_OK.PerformClick()
-            End Sub)
-        FORMMDI.MNU_AnalysisGSC()
-        FORMMDI.MNU_AnalysisRun()
+        RunGoalSeek(J, "0.06")
         Assert.Empty(Dialogs.Messages)
         Assert.True(SolverConverged, SolverMessage)
         Assert.InRange(PipeResults(2).Mdot, 0.0599, 0.0601)
@@ -1118,6 +1133,35 @@ Public Class JobTests
         Dim J As Integer = SeekValveLossValue(Function(f) f.OPT_Loss_KvConstant, "40")
         Assert.Equal(CInt(enumJctLossType.KvLossType), JctObj(J).JValve.LossType)
         Assert.InRange(JctObj(J).JValve.LossValue(diaChangeEnum.diaSolver), 25.99 * 0.997, 25.99 * 1.003)
+    End Sub
+
+    ' Air at 75 deg. F from J1 (17 psia) through pipe 1 (180 ft, 0.085 ft across), a branch and
+    ' pipe 2 (140 ft, 0.07 ft) into 14.7 psia; goal seek on J1's pressure, bounded 15 to 19 psia,
+    ' for 0.06 lbm/s in pipe 2. Hand (Fanno pipes, smooth, Colebrook, 14.7 psia stagnation at the
+    ' outlet): 0.06 lbm/s needs 28.36 psia; at the upper bound, 19 psia, pipe 2 carries 0.027484.
+    ' The run stops there and warns that the goal was not met.
+    <Fact>
+    Public Sub GoalSeekOutOfReachStopsAtTheVariablesBound()
+        BuildLine(JunctionTypeEnum.BRANCH, 17, 75, 14.7, 180, 0.085, 140, 0.07)
+        SetModelStatus(False, True, False)
+        RunGoalSeek(0, "0.06", "15", "19")
+        Assert.InRange(JctObj(JctIndexFromTag(1)).JPresKnown.PressureSolver, 18.999, 19.0)
+        Assert.InRange(PipeResults(2).Mdot, 0.027484 * 0.999, 0.027484 * 1.001)
+        Assert.Contains("***WARNING*** GSC Goal may not be valid. User goal: 0.06 lbm/sec, Final goal result: 0.0274845 lbm/sec.", FORMOutput.LST_GeneralWarnings.Items.Cast(Of String))
+    End Sub
+
+    ' The valve line with goal seek on the valve's K for 0.1 lbm/s in pipe 2: even K 0 passes only
+    ' 0.075264 lbm/s (hand as above). The run ends within a minute with K at its lower limit, 0,
+    ' and warns that the goal was not met.
+    <Fact>
+    Public Sub GoalSeekOutOfReachOfAValveEndsAtItsLowerLimit()
+        Dim J As Integer = BuildValveLine(Function(f) f.OPT_Loss_KConstant, "1")
+        Dim Watch As Diagnostics.Stopwatch = Diagnostics.Stopwatch.StartNew()
+        RunGoalSeek(J, "0.1")
+        Assert.InRange(Watch.Elapsed.TotalSeconds, 0, 60)
+        Assert.Equal(0!, JctObj(J).JValve.LossValue(diaChangeEnum.diaSolver))
+        Assert.InRange(PipeResults(2).Mdot, 0.075264 * 0.999, 0.075264 * 1.001)
+        Assert.Contains("***WARNING*** GSC Goal may not be valid. User goal: 0.1 lbm/sec, Final goal result: 0.0752619 lbm/sec.", FORMOutput.LST_GeneralWarnings.Items.Cast(Of String))
     End Sub
 
     ' Import Excel Change Data on the valve line with a valve of K 1: the AFT Transfer sheet's row
