@@ -527,7 +527,7 @@ PROC_EXIT:
         StatusFlag = 0
         LineNumber = 1
         ErrLocation = ""
-        SepType = sepTypeEnum.sepblank
+        SepType = sepTypeEnum.sepComma
         If ScenarioIndex = 0 Then
             Call SendDataToReadMod(-3)
         Else
@@ -577,7 +577,7 @@ PROC_EXIT:
                         If EndCondition = 0 Then
                             LocalOptCtrlUDT.DOTCtrlData(Counter).ParamVal = IntData
                         End If
-                    Case DataTypeScalarEnum.datatypeScalardouble, DataTypeScalarEnum.datatypeScalarsingle
+                    Case DataTypeScalarEnum.datatypeScalardouble, DataTypeScalarEnum.datatypeScalarsingle, OptCtrlTypeEnum.opctrlDebug
                         Call GetDoubleData(RecordString, LineNumber, SepType, RealData, EndCondition)
                         If EndCondition = 0 Then
                             LocalOptCtrlUDT.DOTCtrlData(Counter).ParamVal = RealData
@@ -608,7 +608,7 @@ PROC_EXIT:
         If StatusFlag > 0 Then
             LineNumber = 1
             ' The first number on the line is the count, and the numbers after it are the entries.
-            ' Example: "3 4 0 7" gives count 3 and adds 4 and 7. The 0 uses up one slot of the
+            ' Example: "3,4,0,7" gives count 3 and adds 4 and 7. The 0 uses up one slot of the
             ' count but is not added. A line shorter than its count stops early and keeps what was
             ' added.
             Call GetLongData(RecordString, LineNumber, SepType, NumCtrlSets, EndCondition)

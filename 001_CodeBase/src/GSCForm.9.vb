@@ -467,8 +467,9 @@ NextOuterK:
 
     End Sub
     Private Sub CMB_GoalEditor_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles CMB_GoalEditor.KeyPress
-        ' Typed keys are discarded, so goal cells only take values chosen from the list.
-        e.Handled = True
+        ' Typed keys are discarded in the list columns, so they only take values chosen from the
+        ' list; the goal value and weighting factor are typed.
+        e.Handled = FilledGoalCol <> grdGoalColEnum.grdGoalColValue And FilledGoalCol <> grdGoalColEnum.grdGoalColWeightingFactors
     End Sub
 
 End Class

@@ -599,10 +599,11 @@ Partial Module Optimization
     End Function
 
     ''' <summary>
-    ''' Resets the cost report units to the preferred monetary units.
+    ''' Resets the cost report units to the preferred units of the cost data type: money, or the
+    ''' engineering cost's units (a pipe weight's mass).
     ''' </summary>
     Public Sub SetUserCostReportUnits()
-        CostSettings.UserCostUnits = ParameterData.PreferredUnits(cPreferredUnitEnum.PREFMoney)
+        SetOutputCostUnits(-1, 0)
     End Sub
 
     ''' <summary>

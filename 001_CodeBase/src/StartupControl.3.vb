@@ -174,7 +174,6 @@ Partial Public Class StartupControl
     Private Sub LLBL_File1_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LLBL_File1.LinkClicked
         ' FileToOpen and FormExitType must be set before DialogResult, because setting
         ' DialogResult ends a modal form.
-        FormExitType = FormExitOptions.startupOpenModel
         ' A Tag that does not convert to a positive number means this link holds no LastFile slot.
         ' The form then stays open.
         If CInteger(LLBL_File1.Tag, False) > 0 Then
@@ -183,43 +182,44 @@ Partial Public Class StartupControl
             MsgBox("That file no longer exists.", MsgBoxStyle.Critical, AFTAppName)
             Exit Sub
         End If
+        FormExitType = FormExitOptions.startupOpenModel
         Me.DialogResult = DialogResult.OK
         Me.Close()
     End Sub
 
 
     Private Sub LLBL_File2_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LLBL_File2.LinkClicked
-        FormExitType = FormExitOptions.startupOpenModel
         If CInteger(LLBL_File2.Tag, False) > 0 Then
             FileToOpen = LastFile(CInt(LLBL_File2.Tag))     'tag property of link label holds which item of lastfiles
         Else
             MsgBox("That file no longer exists.", MsgBoxStyle.Critical, AFTAppName)
             Exit Sub
         End If
+        FormExitType = FormExitOptions.startupOpenModel
         Me.DialogResult = DialogResult.OK
         Me.Close()
     End Sub
 
     Private Sub LLBL_File3_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LLBL_File3.LinkClicked
-        FormExitType = FormExitOptions.startupOpenModel
         If CInteger(LLBL_File3.Tag, False) > 0 Then
             FileToOpen = LastFile(CInt(LLBL_File3.Tag))     'tag property of link label holds which item of lastfiles
         Else
             MsgBox("That file no longer exists.", MsgBoxStyle.Critical, AFTAppName)
             Exit Sub
         End If
+        FormExitType = FormExitOptions.startupOpenModel
         Me.DialogResult = DialogResult.OK
         Me.Close()
     End Sub
 
     Private Sub LLBL_File4_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LLBL_File4.LinkClicked
-        FormExitType = FormExitOptions.startupOpenModel
         If CInteger(LLBL_File4.Tag, False) > 0 Then
             FileToOpen = LastFile(CInt(LLBL_File4.Tag))     'tag property of link label holds which item of lastfiles
         Else
             MsgBox("That file no longer exists.", MsgBoxStyle.Critical, AFTAppName)
             Exit Sub
         End If
+        FormExitType = FormExitOptions.startupOpenModel
         Me.DialogResult = DialogResult.OK
         Me.Close()
     End Sub

@@ -260,6 +260,35 @@ Public Class AnalysisSetupTests
         Assert.Equal("Total of All Model Costs = 250  U.S. Dollars", FORMOutput.LST_GeneralOutput.Items.Cast(Of Object).Last().ToString())
     End Sub
 
+    ' The two-pressure model's pipe (1000 ft) of the internal database's steel (7850 kg/m3 =
+    ' 490.06 lbm/ft3), 1 inch of its first type (wall pi/4 (1.315^2 - 1.049^2) = 0.49388 in2), its
+    ' weight calculated (sizing objective Pipe Weight, Calculate Costs), Output Control's OK, a
+    ' run: 1000 x 490.06 x 0.49388 / 144 = 1680.8 lbm, reported in lbm with no message.
+    <Fact>
+    Public Sub PipeWeightReportAfterOutputControlReadsPounds()
+        BuildTwoPressureModel()
+        Dim Steel As CPipeMaterial = PipeMaterialList(1)
+        With PipeObj(1)
+            .Material = Steel.Name : .Size = Steel.PipeSize(1).Name : .MaterialType = Steel.PipeSize(1).PipeType(1).Name
+            .IDUnits = Steel.PipeSize(1).PipeType(1).IDUnits : .ID = Steel.PipeSize(1).PipeType(1).ID
+            .OptimizeFlag = optlevelEnum.optlevelCostReportOnly
+        End With
+        ' Automatic sizing is a licensed module: the test starts behind its check.
+        FORMMDI.APS_ANS_SizingMode = aps_ans_sizingmodeEnum.aps_ans_sizingmodeNetwork
+        Dim PageShown = Function() FORMSizingPanel.SplitContainerControl1.Panel1.Controls(0)
+        FORMMDI.SetActiveForm(FORMSizingPanel)
+        CType(PageShown(), SizingObjectiveUC).OPT_Obj_PipeWeight.Checked = True
+        For Page As Integer = 1 To 4
+            FORMSizingPanel.BTN_ButtonPanelRight.PerformClick()
+        Next
+        CType(PageShown(), SizingMethodUC).OPT_Optimize_CalculateCosts.Checked = True
+        Dialogs.Answer(Of OutputPreferenceForm)(Sub(f) f.BTN_OK.PerformClick())
+        FORMMDI.MNU_AnalysisOutput()
+        FORMMDI.MNU_AnalysisRun()
+        Assert.Empty(Dialogs.Messages)
+        Assert.Equal("Total of All Model Costs = 1681  lbm", FORMOutput.LST_GeneralOutput.Items.Cast(Of Object).Last().ToString())
+    End Sub
+
     ' Air at 68 deg. F from J1 through pipe 1 (800 ft), a branch J2 and pipe 2 (384 ft) into J3,
     ' both pipes 0.05 ft across. Goal seek with the pressures of J1 and J3 as variables: pipe 1
     ' carries 5E-4 lbm/sec and pipe 2's inlet static pressure is 14.9 psia. The laminar isothermal
@@ -269,6 +298,18 @@ Public Class AnalysisSetupTests
     '   J3^2 = 14.9^2 - 6.69 x 384 x 5E-4 = 222.01 - 1.28, J3 = 14.857 psia.
     <Fact>
     Public Sub GoalSeekWithTwoVariablesMeetsTwoGoals()
+        SetTwoGoalsOnTwoVariables()
+        FORMMDI.MNU_AnalysisRun()
+        Assert.Empty(Dialogs.Messages)
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(PipeResults(1).Mdot, 0.0004995, 0.0005005)
+        Assert.InRange(GSCManager.GoalObj(2).GoalActualSolver, 14.89!, 14.91!)
+        Assert.InRange(JctObj(JctIndexFromTag(1)).JPresKnown.PressureSolver, 14.98!, 15.0!)
+        Assert.InRange(JctObj(JctIndexFromTag(3)).JPresKnown.PressureSolver, 14.85!, 14.865!)
+    End Sub
+
+    ' The model above and its goal seek as set in Goal Seek & Control.
+    Private Shared Sub SetTwoGoalsOnTwoVariables()
         Dim Api As New AFTAPI.AFTAPIService
         Assert.Equal("", Api.AFTAPIAddJctByCoords(JunctionTypeEnum.PRESSURE_KNOWN, 1, 100, 100))
         Assert.Equal("", Api.AFTAPIAddJctByCoords(JunctionTypeEnum.BRANCH, 2, 300, 100))
@@ -321,13 +362,67 @@ Public Class AnalysisSetupTests
                 f.BTN_OK.PerformClick()
             End Sub)
         FORMMDI.MNU_AnalysisGSC()
+    End Sub
+
+    ' The model and goal seek of GoalSeekWithTwoVariablesMeetsTwoGoals saved by File, Save As and
+    ' opened again after New: its two variables and two goals come back applied and its run meets
+    ' the goals (5E-4 lbm/sec, 14.9 psia; J1 14.990 and J3 14.857 psia by hand, above).
+    <Fact>
+    Public Sub ReopenedModelSeeksItsTwoGoals()
+        SetTwoGoalsOnTwoVariables()
+        ' The module's licence as the start would check it out (its data are saved and read); the
+        ' test's air saved as this program's own fluid, kept when the model is read back.
+        GSCEnabled = True
+        SystemData.ProjectFluid(1).FluidType = FluidTypeEnum.FluidTypeArrowSingle
+        Dim ModelFile As String = TempFile("GoalSeek.aro")
+        Dialogs.AnswerFile(ModelFile)
+        FORMMDI.MNU_FileSaveAs()
+        FORMMDI.MNU_FileNew()
+        WorkspaceScenarioTests.KeepTheModelsFluid()
+        FORMMDI.MNU_FilePrevious(1)
         FORMMDI.MNU_AnalysisRun()
         Assert.Empty(Dialogs.Messages)
         Assert.True(SolverConverged, SolverMessage)
         Assert.InRange(PipeResults(1).Mdot, 0.0004995, 0.0005005)
         Assert.InRange(GSCManager.GoalObj(2).GoalActualSolver, 14.89!, 14.91!)
-        Assert.InRange(JctObj(JctIndexFromTag(1)).JPresKnown.PressureSolver, 14.98!, 15.0!)
         Assert.InRange(JctObj(JctIndexFromTag(3)).JPresKnown.PressureSolver, 14.85!, 14.865!)
+    End Sub
+
+    ' Goal Seek & Control, a new goal: 0.042 typed into its Goal Value cell and 2.5 into its
+    ' Weighting Factor cell are stored as typed; a key typed into its parameter cell (a list,
+    ' opened by F2) is refused.
+    <Fact>
+    Public Sub GoalValueAndWeightingFactorAreStoredAsTyped()
+        BuildTwoPressureModel()
+        FORMMDI.gscAccess = gscAccessEnum.gscAccessUse
+        Dim Hidden As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        Dim Parameter As String = Nothing
+        Dim Shown As String = Nothing
+        Dialogs.Answer(Of GSCForm)(
+            Sub(f)
+                f.TAB_Specs.SelectedTab = f.TAB_Goals
+                f.BTN_NewGoal.PerformClick()
+                f.CHK_UseWeightFactorsOnGoals.Checked = True
+                Parameter = f.GRD_Goals.TextMatrix(1, 4)
+                ' The last click, on the value cell, closes the parameter cell.
+                For Each Typed As Object() In {New Object() {6, "0.042"}, New Object() {13, "2.5"}, New Object() {4, "x"}, New Object() {6, ""}}
+                    f.GRD_Goals.ShowCell(1, CInt(Typed(0)))
+                    GraphOutputTests.ClickCell(f.GRD_Goals, 1, CInt(Typed(0)))
+                    If CInt(Typed(0)) = 4 Then GetType(Control).GetMethod("OnKeyDown", Hidden).Invoke(f.GRD_Goals, {New KeyEventArgs(Keys.F2)})
+                    ' The first key opens the cell's editor; the editor takes the rest unless it refuses them.
+                    For Each Key As Char In CStr(Typed(1))
+                        Dim Press As New KeyPressEventArgs(Key)
+                        GetType(Control).GetMethod("OnKeyPress", Hidden).Invoke(If(f.GRD_Goals.Editor, f.GRD_Goals), {Press})
+                        If Not Press.Handled Then f.GRD_Goals.Editor.Text &= Key
+                    Next
+                Next
+                Shown = f.GRD_Goals.TextMatrix(1, 4)
+                f.BTN_OK.PerformClick()
+            End Sub)
+        FORMMDI.MNU_AnalysisGSC()
+        Assert.Equal(Parameter, Shown)
+        Assert.Equal(0.042!, GSCManager.GoalObj(1).GoalValue)
+        Assert.Equal(2.5!, GSCManager.GoalObj(1).GoalWeighting)
     End Sub
 
     ' J1 24 psia at 0 ft, J2 15 psia at 2500 ft (its window), 1800 ft of 0.12 ft pipe (A = 0.011310

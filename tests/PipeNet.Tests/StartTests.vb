@@ -195,4 +195,30 @@ Public Class StartTests
         End Try
     End Sub
 
+    ' With no recent model the start-up window's first link reads "No Files Available": clicked, it
+    ' says the file no longer exists; the window closed by its close box then leaves for the
+    ' workspace, with no model to open.
+    <Fact>
+    Public Sub StartUpWindowClosedAfterNoFilesAvailableGoesToTheWorkspace()
+        Dialogs.Watch()
+        StartBehindLicenceCheck()
+        Try
+            Array.Clear(LastFile, 0, LastFile.Length)
+            FORMMDI.Show()
+            Dim Offered As String = Nothing
+            Dialogs.Answer(Of StartupControl)(Sub(f)
+                                                  Offered = f.LLBL_File1.Text
+                                                  GetType(LinkLabel).GetMethod("OnLinkClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.LLBL_File1, {New LinkLabelLinkClickedEventArgs(f.LLBL_File1.Links(0))})
+                                                  f.Close()
+                                              End Sub)
+            Dim StartUp As New StartupControl
+            StartUp.ShowDialog(FORMMDI)
+            Assert.Equal("No Files Available", Offered)
+            Assert.Equal({"That file no longer exists."}, Dialogs.Messages)
+            Assert.Equal(StartupControl.FormExitOptions.startupWorkspace, StartUp.FormExitType)
+        Finally
+            CloseMainWindow()
+        End Try
+    End Sub
+
 End Class

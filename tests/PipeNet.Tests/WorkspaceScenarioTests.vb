@@ -388,7 +388,7 @@ Public Class WorkspaceScenarioTests
     End Sub
 
     ' Answers the question a scenario's load asks about the test's air: the model's fluid is kept.
-    Private Shared Sub KeepTheModelsFluid()
+    Friend Shared Sub KeepTheModelsFluid()
         Dialogs.Answer(Of GeneralOptionsForm)(Sub(f)
                                                    f.OPT_GeneralOptions_Option2.Checked = True
                                                    f.BTN_OK.PerformClick()
