@@ -174,6 +174,7 @@ Partial Module Dialog
 
         FORMMDI.displayStatus("Opening File - Graph List Items")
         CGraphSet.ReadAllGraphSets(FileNum)
+        FORMMDI.GraphList.GraphStateLoadList(-1)
 
         If GSCEnabled Then
             FORMMDI.displayStatus("Opening File - GSC Data")

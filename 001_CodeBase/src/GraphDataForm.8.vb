@@ -551,7 +551,7 @@ ByVal e As System.Windows.Forms.ItemCheckEventArgs) Handles chklst_PvSMultiplePu
     Private Sub Load_ListBoxes()
 
         Dim i As Integer
-        chklst_SolutionsParameters.AFTList.Clear()
+        chklst_SolutionsParameters.BindStart()
 
         Dim TypeToLoad As Boolean
         Select Case cmb_SolutionsParameter.SelectedIndex
@@ -589,6 +589,7 @@ ByVal e As System.Windows.Forms.ItemCheckEventArgs) Handles chklst_PvSMultiplePu
                 Next i
 
         End Select
+        chklst_SolutionsParameters.BindEnd()
 
     End Sub
 

@@ -266,7 +266,7 @@ Partial Public Class MDI_Form
     End Sub
 
     Public Sub MNU_EditCopyGraphData()
-        SaveGraphDataDialog()
+        Clipboard.SetText(CopyGraphDataToStr(FORMGraph.GRA_Data, Nothing))
     End Sub
 
     Friend Sub MNU_EditPaste(ByVal Offset As WORKMOD.ProcessClipStrOffsetEnum)

@@ -451,6 +451,59 @@ Public Class GraphResultsTests
         End With
     End Sub
 
+    ' Profile of pipe 1 (1000 ft, 14.8 to 14.7 psia) added to the graph list as P1, the model
+    ' saved as, New, and opened again: the list shows P1 in My Graphs, and after a run P1 loaded
+    ' draws the same curve.
+    <Fact>
+    Public Sub GraphListOfAReopenedModelShowsItsSavedGraph()
+        BuildTwoPressureModel()
+        RunAndShowGraphs()
+        ProfileOf(0)
+        FORMGraphData.btn_Apply.PerformClick()
+        Dim Curve = Function() Points(FORMGraph.GRA_Data.Series(0)).Select(Function(p) p.NumericalArgument & "@" & Math.Round(p.Values(0), 4)).ToList()
+        Dim Saved As List(Of String) = Curve()
+        Dialogs.Answer(Of NameForm)(Sub(f)
+                                        f.TXT_Name.Text = "P1"
+                                        f.DialogResult = DialogResult.OK
+                                    End Sub)
+        FORMMenus.tb_gr_Create.PerformClick()
+        Dim ModelFile As String = TempFile("GraphList.aro")
+        Dialogs.AnswerFile(ModelFile)
+        FORMMDI.MNU_FileSaveAs()
+        FORMMDI.MNU_FileNew()
+        Dialogs.AnswerFile(ModelFile)
+        FORMMDI.MNU_FileOpenProject()
+        With FORMMDI.GraphList.lst_Current
+            Assert.Equal({"My Graphs/P1"}, .Nodes.Cast(Of TreeNode)().SelectMany(Function(g) g.Nodes.Cast(Of TreeNode)().Select(Function(n) g.Text & "/" & n.Text)))
+            FORMMDI.MNU_AnalysisRun()
+            .SelectedNode = .Nodes(0).Nodes(0)
+        End With
+        FORMMenus.tb_gr_Load.PerformClick()
+        Assert.Equal({"0@14.8", "1000@14.7"}, Saved)
+        Assert.Equal(Saved, Curve())
+    End Sub
+
+    ' Profile of pipe 1 (1000 ft, 14.8 to 14.7 psia): Edit > Copy X-Y Data puts the graph's
+    ' points on the clipboard, 0 ft 14.8 psia to 1000 ft 14.7 psia, as the graph toolbar's Copy
+    ' X-Y Data does (no save dialog).
+    <Fact>
+    Public Sub EditCopyXYDataCopiesTheGraphsPoints()
+        BuildTwoPressureModel()
+        RunAndShowGraphs()
+        ProfileOf(0)
+        FORMGraphData.btn_Apply.PerformClick()
+        Clipboard.Clear()
+        ToolbarItem(FORMGraph.tsb_Graph_Results.Items, FORMGraph.tb_GR_CopyData).PerformClick()
+        Dim Toolbar As String = Clipboard.GetText()
+        Clipboard.Clear()
+        FORMMenus.tb_Edit_CopyData.PerformClick()
+        Assert.Equal(Toolbar, Clipboard.GetText())
+        Dim Rows As String()() = Toolbar.TrimEnd().Split(CChar(vbLf)).Select(Function(l) l.TrimEnd(CChar(vbCr)).Split(CChar(vbTab))).ToArray()
+        Assert.Equal({0.0, 14.8}, Rows.First().Select(Function(v) Math.Round(CDbl(v), 4)))
+        Assert.Equal({1000.0, 14.7}, Rows.Last().Select(Function(v) Math.Round(CDbl(v), 4)))
+        Assert.Empty(Dialogs.Messages)
+    End Sub
+
     ' Profile of pipes 2 and 3 (500 ft each, J1 14.8 to J2 14.7 psia; laminar isothermal air,
     ' so p^2 falls evenly along the path: J3 at 500 ft is sqrt((14.8^2 + 14.7^2) / 2) = 14.7501
     ' psia), and the same on a secondary Y axis (Add, Insert Secondary Y), drawn over its own

@@ -124,6 +124,39 @@ Public Class TransientTests
         Next
     End Sub
 
+    ' The pipe's flow graphed against time, then Analysis > Time Simulation again (steady), the
+    ' Output window's mass flow column set to lbm/hr and a run at the table's first 20 psia: the
+    ' Solutions tab opens (its parameter list filled one pixel high, the graph panel waiting for
+    ' the side panel's Graph Control tab), and there the pipe's mass flow is HandMassFlow(0) =
+    ' 4.399E-5 lbm/s, the Output window's 0.1580 lbm/hr.
+    <Fact>
+    Public Sub SolutionsTabGraphsASteadyRunAfterATransientGraph()
+        GraphOfAPipesFlowAgainstTimeShowsEachWrittenStep()
+        FORMMDI.MNU_AnalysisTime()
+        Dim Grid As RENVEVIAGrid = FORMOutput.GRD_PipeOutput
+        Dim Col As Integer = GraphOutputTests.ColumnOf(Grid, "Mass Flow Rate")
+        Dialogs.Answer(Of UnitChangeForm)(Sub(f)
+                                              f.LST_Units.SelectedIndex = f.LST_Units.Items.Cast(Of Object).ToList().FindIndex(Function(u) u.ToString() = "lbm/hr")
+                                              f.BTN_OK.PerformClick()
+                                          End Sub)
+        GraphOutputTests.ClickCell(Grid, 0, Col)
+        Grid.GetType().GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Grid, {EventArgs.Empty})
+        FORMMDI.MNU_AnalysisRun()
+        FORMGraphData.tab_Specs.SelectedTabPage = FORMGraphData.tab_Solutions
+        FORMMDIControls.tabTop.SelectedTabPage = FORMMDIControls.tbScenario
+        FORMMDIControls.tabTop.SelectedTabPage = FORMMDIControls.tbGraphList
+        With FORMGraphData
+            .tab_Specs.SelectedTabPage = .tab_Solutions
+            .chklst_SolutionsComponents.SetItemChecked(0, True)
+            .chklst_SolutionsParameters.SetItemChecked(.chklst_SolutionsParameters.AFTListGetIndex("Mass Flow Rate"), True)
+            .btn_Apply.PerformClick()
+        End With
+        Assert.Empty(Dialogs.Messages)
+        Dim Flow As Double = FORMGraph.GRA_Data.Series(0).Points(0).Values(0)
+        Assert.InRange(Flow, HandMassFlow(0) * 0.99, HandMassFlow(0) * 1.01)
+        Assert.Equal(CDbl(Grid.TextMatrix(1, Col)), Flow * 3600, 4)
+    End Sub
+
     <Fact>
     Public Sub AnimatedProfileStepsThroughTheWrittenPressures()
         BuildFallingPressureModel()
