@@ -145,13 +145,13 @@ Partial Module SolveMod
                 Case PipeOutputParameters.OUT_PIPE_TO_OUT : Kind = ValueKindEnum.kTemperature : Return .TStag2
                 Case PipeOutputParameters.OUT_PIPE_TO_AVG : Kind = ValueKindEnum.kTemperature : Return (.TStag1 + .TStag2) / 2
                 Case PipeOutputParameters.OUT_PIPE_DTO : Kind = ValueKindEnum.kTempDiff : Return .TStag1 - .TStag2
-                Case PipeOutputParameters.OUT_PIPE_ENTH_IN : Kind = ValueKindEnum.kEnthalpy : Return Cp * .TStatic1
-                Case PipeOutputParameters.OUT_PIPE_ENTH_OUT : Kind = ValueKindEnum.kEnthalpy : Return Cp * .TStatic2
-                Case PipeOutputParameters.OUT_PIPE_ENTH_AVG : Kind = ValueKindEnum.kEnthalpy : Return Cp * (.TStatic1 + .TStatic2) / 2
-                Case PipeOutputParameters.OUT_PIPE_ENTHO_IN : Kind = ValueKindEnum.kEnthalpy : Return Cp * .TStag1
-                Case PipeOutputParameters.OUT_PIPE_ENTHO_OUT : Kind = ValueKindEnum.kEnthalpy : Return Cp * .TStag2
-                Case PipeOutputParameters.OUT_PIPE_ENTHO_AVG : Kind = ValueKindEnum.kEnthalpy : Return Cp * (.TStag1 + .TStag2) / 2
-                Case PipeOutputParameters.OUT_PIPE_DENTHO : Kind = ValueKindEnum.kEnthalpy : Return Cp * (.TStag1 - .TStag2)
+                Case PipeOutputParameters.OUT_PIPE_ENTH_IN : Kind = ValueKindEnum.kEnthalpy : Return FluidEnthalpy(.PStatic1, .TStatic1)
+                Case PipeOutputParameters.OUT_PIPE_ENTH_OUT : Kind = ValueKindEnum.kEnthalpy : Return FluidEnthalpy(.PStatic2, .TStatic2)
+                Case PipeOutputParameters.OUT_PIPE_ENTH_AVG : Kind = ValueKindEnum.kEnthalpy : Return (FluidEnthalpy(.PStatic1, .TStatic1) + FluidEnthalpy(.PStatic2, .TStatic2)) / 2
+                Case PipeOutputParameters.OUT_PIPE_ENTHO_IN : Kind = ValueKindEnum.kEnthalpy : Return FluidEnthalpy(.PStag1, .TStag1)
+                Case PipeOutputParameters.OUT_PIPE_ENTHO_OUT : Kind = ValueKindEnum.kEnthalpy : Return FluidEnthalpy(.PStag2, .TStag2)
+                Case PipeOutputParameters.OUT_PIPE_ENTHO_AVG : Kind = ValueKindEnum.kEnthalpy : Return (FluidEnthalpy(.PStag1, .TStag1) + FluidEnthalpy(.PStag2, .TStag2)) / 2
+                Case PipeOutputParameters.OUT_PIPE_DENTHO : Kind = ValueKindEnum.kEnthalpy : Return FluidEnthalpy(.PStag1, .TStag1) - FluidEnthalpy(.PStag2, .TStag2)
                 Case PipeOutputParameters.OUT_PIPE_RHO_IN : Kind = ValueKindEnum.kDensity : Return .Rho1
                 Case PipeOutputParameters.OUT_PIPE_RHO_OUT : Kind = ValueKindEnum.kDensity : Return .Rho2
                 Case PipeOutputParameters.OUT_PIPE_RHO_AVG : Kind = ValueKindEnum.kDensity : Return (.Rho1 + .Rho2) / 2
@@ -174,9 +174,9 @@ Partial Module SolveMod
                 Case PipeOutputParameters.OUT_PIPE_RN_IN : Return .Re
                 Case PipeOutputParameters.OUT_PIPE_RN_OUT : Return SafeDiv(.Re * .Mu, GasViscosity(.TStag2, .PStag2))
                 Case PipeOutputParameters.OUT_PIPE_RN_AVG : Return SafeDiv(.Re * .Mu, GasViscosity((.TStag1 + .TStag2) / 2, (.PStag1 + .PStag2) / 2))
-                Case PipeOutputParameters.OUT_PIPE_Z_IN : Return GasZ(.PStatic1, .TStatic1)
-                Case PipeOutputParameters.OUT_PIPE_Z_OUT : Return GasZ(.PStatic2, .TStatic2)
-                Case PipeOutputParameters.OUT_PIPE_Z_AVG : Return GasZ((.PStatic1 + .PStatic2) / 2, (.TStatic1 + .TStatic2) / 2)
+                Case PipeOutputParameters.OUT_PIPE_Z_IN : Return GasRz(.PStatic1, .TStatic1) / FluidRg
+                Case PipeOutputParameters.OUT_PIPE_Z_OUT : Return GasRz(.PStatic2, .TStatic2) / FluidRg
+                Case PipeOutputParameters.OUT_PIPE_Z_AVG : Return GasRz((.PStatic1 + .PStatic2) / 2, (.TStatic1 + .TStatic2) / 2) / FluidRg
                 'the gas's conductivity (FluidConductivity, Btu/sec-ft-R) in Btu/hr-ft-R
                 Case PipeOutputParameters.OUT_PIPE_KT_IN : Kind = ValueKindEnum.kConductivity : Return FluidConductivity(.TStatic1, .PStatic1) * 3600
                 Case PipeOutputParameters.OUT_PIPE_KT_OUT : Kind = ValueKindEnum.kConductivity : Return FluidConductivity(.TStatic2, .PStatic2) * 3600
@@ -199,8 +199,8 @@ Partial Module SolveMod
                 Case PipeOutputParameters.OUT_PIPE_SV_OUT : Kind = ValueKindEnum.kSpecificVolume : Return SafeDiv(1, .Rho2)
                 Case PipeOutputParameters.OUT_PIPE_SV_AVG : Kind = ValueKindEnum.kSpecificVolume : Return (SafeDiv(1, .Rho1) + SafeDiv(1, .Rho2)) / 2
                 'flow energy: the mass flow times the stagnation enthalpy
-                Case PipeOutputParameters.OUT_PIPE_E_IN : Kind = ValueKindEnum.kHeatRate : Return .Mdot * Cp * .TStag1
-                Case PipeOutputParameters.OUT_PIPE_E_OUT : Kind = ValueKindEnum.kHeatRate : Return .Mdot * Cp * .TStag2
+                Case PipeOutputParameters.OUT_PIPE_E_IN : Kind = ValueKindEnum.kHeatRate : Return .Mdot * FluidEnthalpy(.PStag1, .TStag1)
+                Case PipeOutputParameters.OUT_PIPE_E_OUT : Kind = ValueKindEnum.kHeatRate : Return .Mdot * FluidEnthalpy(.PStag2, .TStag2)
                 Case PipeOutputParameters.OUT_PIPE_DT : Kind = ValueKindEnum.kTempDiff : Return .TStatic1 - .TStatic2
                 Case PipeOutputParameters.OUT_PIPE_DSGNFCT : Return PipeObj(p).DesignFactor(diaChangeEnum.diaSolver)
                 'heat transfer: the heat into the gas (its flux on the inner wall area), the coefficients and the

@@ -51,6 +51,7 @@ Partial Module SolveMod
         Dim UA As Double 'conductance to the ambient, Btu/sec-R per ft
         Dim TAmb As Double 'deg. R
         Dim MCp As Double 'mdot cp, Btu/sec-R
+        Dim Real As Boolean 'a real gas (RealGas), of the Z R (GasRz) and enthalpy (FluidEnthalpy) of each point's state
     End Structure
 
     ''' <summary>
@@ -143,7 +144,7 @@ Partial Module SolveMod
         If D <= 0 Or A <= 0 Or L <= 0 Or Mdot <= 0 Then Return False
         K = If(PipeElem(p) > 0, ElemK(PipeElem(p)), 0)
         C.Gamma = FluidGamma
-        C.Rz = P0In * 144 / (FluidDensity(P0In, T0In) * T0In)
+        C.Rz = GasRz(P0In, T0In)
         C.MCp = Mdot * GasCp()
         If PipeMethod = 7 Or (PipeMethod <= 5 And PipeObj(p).HeatTransferModel = 1) Then
             C.Iso = True
@@ -151,6 +152,7 @@ Partial Module SolveMod
             If C.TIso <= 0 Then C.TIso = T0In
         End If
         If PipeMethod = 7 Then Return IsothermalLaw(p, Mdot, P0In, T0In, K, C, S)
+        C.Real = Not C.Iso AndAlso PipeMethod <= 5 AndAlso RealGas(P0In, T0In)
 
         S.MIn = InletMach(Mdot / A, P0In, T0In, C)
         If S.MIn < 0 Then Return False
@@ -160,6 +162,11 @@ Partial Module SolveMod
         Pst = P0In / Psi ^ (C.Gamma / (C.Gamma - 1))
         S.TIn = T0 / Psi
         S.PIn = Pst
+        If C.Real Then
+            'a real gas enters at its stagnation enthalpy less its kinetic energy, V^2 = k Z R T gc M^2
+            S.TIn = EnthalpyT(Pst, FluidEnthalpy(P0In, T0In) - C.Gamma * GasRz(Pst, S.TIn) * S.TIn * M2 / (2 * FT_LBF_PER_BTU), S.TIn)
+            T0 = S.TIn * Psi
+        End If
         S.Ff = PipeFf(p, Mdot, S.TIn, Pst)
         C.Pipe = p : C.Mdot = Mdot : C.G = Mdot / A : C.D = D : C.KDL = K * D / L
 
@@ -247,7 +254,8 @@ Partial Module SolveMod
         S.POut = Pst
         S.T0Out = If(C.Iso, C.TIso * Psi, T0)
         S.P0Out = Pst * Psi ^ (C.Gamma / (C.Gamma - 1))
-        S.Q = C.MCp * (S.T0Out - T0In)
+        If C.Real Then S.T0Out = EnthalpyT(S.P0Out, FluidEnthalpy(Pst, S.TOut) + C.Gamma * GasRz(Pst, S.TOut) * S.TOut * M2 / (2 * FT_LBF_PER_BTU), S.T0Out)
+        S.Q = Mdot * (FluidEnthalpy(S.P0Out, S.T0Out) - FluidEnthalpy(P0In, T0In))
         If WithLayers And PipeMethod <= 5 Then Call PipeHeat(p, Mdot, S.T0Out, S.TOut, S.POut, PipeFf(p, Mdot, S.TOut, S.POut), C, S, 2, True)
         Return True
     End Function
@@ -359,16 +367,42 @@ Partial Module SolveMod
     ''' influence coefficients, psi = 1 + (k - 1)/2 M^2):
     '''   dM^2/dx = M^2 psi ((1 + k M^2) H + 2 F) / (1 - M^2);
     ''' in isothermal flow dM^2/dx = 2 M^2 F / (1 - k M^2) and dT0/dx = (k - 1) M^2 T0 F / (psi (1 -
-    ''' k M^2)). Den is 0 at the sonic point. The pressure follows from the flow (MarchP).
+    ''' k M^2)). Den is 0 at the sonic point. The pressure follows from the flow (MarchP). A real gas
+    ''' (C.Real): continuity, momentum and energy in the static state's t = d ln T, p = d ln P and
+    ''' v = d ln V per ft, with Z R and the enthalpy h of the point's state (by differences of 0.5 %),
+    '''   (1 + Zt) t - (1 - Zp) p - v = 0,  p + k M^2 v = -F,  T hT t + P hP p + W v = q,
+    ''' Zp, Zt = d ln(Z R)/d ln(P, T), W = k Z R T M^2 / J = V^2 / (gc J), q the heat per lbm and
+    ''' ft, by Cramer's rule (Tn, Pn, Vn the numerators over T hT); dM^2/dx = M^2 (2 v - Zp p - (1 +
+    ''' Zt) t) and dT0/dx = T0 (t + (k - 1)/2 dM^2/dx / psi), T0 = T psi, each times Den, the
+    ''' determinant over T hT (1 - M^2 for a perfect gas).
     ''' </summary>
     Private Sub MarchSlopes(ByRef C As MarchStepInfo, ByVal X As Double, ByVal M2 As Double, ByVal T0 As Double, ByRef N0 As Double, ByRef NT As Double, ByRef Den As Double)
         Dim K As Double = C.Gamma
         Dim Psi As Double = 1 + (K - 1) / 2 * M2
         Dim T As Double = If(C.Iso, C.TIso, T0 / Psi)
-        Dim F As Double = K * M2 / 2 * (PipeFf(C.Pipe, C.Mdot, T, MarchP(C, M2, T0)) + C.KDL) / C.D + (C.GDz + C.GDzX * (X - C.XMid)) / (C.Rz * T)
+        Dim P As Double = MarchP(C, M2, T0)
+        Dim Rz As Double = If(C.Real, GasRz(P, T), C.Rz)
+        Dim F As Double = K * M2 / 2 * (PipeFf(C.Pipe, C.Mdot, T, P) + C.KDL) / C.D + (C.GDz + C.GDzX * (X - C.XMid)) / (Rz * T)
         Dim H As Double = (C.QConst + C.UA * (C.TAmb - T0)) / C.MCp / T0
+        Dim Zs(3), Hs(3), Zp, Zt, PhP, ThT, W, Q, Tn, Pn, Vn As Double
 
-        If C.Iso Then
+        If C.Real Then
+            'the state 0.5 % above and below in P (0, 1) and in T (2, 3)
+            For i As Integer = 0 To 3
+                Dim Pd As Double = P * If(i = 0, 1.005, If(i = 1, 0.995, 1)), Td As Double = T * If(i = 2, 1.005, If(i = 3, 0.995, 1))
+                Zs(i) = Math.Log(GasRz(Pd, Td)) : Hs(i) = FluidEnthalpy(Pd, Td)
+            Next i
+            Zp = (Zs(0) - Zs(1)) / 0.01 : Zt = (Zs(2) - Zs(3)) / 0.01
+            PhP = (Hs(0) - Hs(1)) / 0.01 : ThT = (Hs(2) - Hs(3)) / 0.01
+            W = K * Rz * T * M2 / FT_LBF_PER_BTU
+            Q = H * T0 * C.MCp / C.Mdot
+            Den = (ThT * (1 - (1 - Zp) * K * M2) + (1 + Zt) * (W - K * M2 * PhP)) / ThT
+            Tn = (Q * (1 - (1 - Zp) * K * M2) + F * (PhP - (1 - Zp) * W)) / ThT
+            Pn = (-(1 + Zt) * (F * W + K * M2 * Q) - F * ThT) / ThT
+            Vn = ((1 + Zt) * (Q + F * PhP) + (1 - Zp) * F * ThT) / ThT
+            N0 = M2 * (2 * Vn - Zp * Pn - (1 + Zt) * Tn)
+            NT = T0 * (Tn + (K - 1) / 2 * N0 / Psi)
+        ElseIf C.Iso Then
             Den = 1 - K * M2
             N0 = 2 * M2 * F
             NT = (K - 1) * M2 * T0 * F / Psi
@@ -384,13 +418,26 @@ Partial Module SolveMod
     ''' temperature T0 (deg. R): G sqrt(Z R T / (k gc)) / M, T = T0 / psi (in isothermal flow TIso).
     ''' </summary>
     Private Function MarchP(ByRef C As MarchStepInfo, ByVal M2 As Double, ByVal T0 As Double) As Double
-        Return C.G * Math.Sqrt(C.Rz * If(C.Iso, C.TIso, T0 / (1 + (C.Gamma - 1) / 2 * M2)) / (C.Gamma * GC * M2)) / 144
+        Dim T As Double = If(C.Iso, C.TIso, T0 / (1 + (C.Gamma - 1) / 2 * M2))
+        Dim P As Double = C.G * Math.Sqrt(C.Rz * T / (C.Gamma * GC * M2)) / 144
+        For i As Integer = 1 To If(C.Real, 8, 0)
+            P = C.G * Math.Sqrt(GasRz(P, T) * T / (C.Gamma * GC * M2)) / 144
+        Next i
+        Return P
+    End Function
+
+    ''' <summary>The temperature (deg. R) at which the working fluid's enthalpy at P (psia) is H (Btu/lbm), by iteration from T.</summary>
+    Private Function EnthalpyT(ByVal P As Double, ByVal H As Double, ByVal T As Double) As Double
+        For i As Integer = 1 To 30
+            T += (H - FluidEnthalpy(P, T)) / GasCp()
+        Next i
+        Return T
     End Function
 
     ''' <summary>
     ''' One fourth-order Runge-Kutta step of the march from (X, M2, T0), in length by H (InMach
     ''' False) or in M^2 by H; False when a stage reaches past the sonic point or, in M^2, the Mach
-    ''' number stops rising.
+    ''' number stops rising, or a real gas's stage past its properties.
     ''' </summary>
     Private Function MarchStep(ByRef C As MarchStepInfo, ByVal InMach As Boolean, ByVal H As Double, ByRef X As Double, ByRef M2 As Double, ByRef T0 As Double) As Boolean
         Dim Y0() As Double = {X, M2, T0}
@@ -401,7 +448,12 @@ Partial Module SolveMod
             For i As Integer = 0 To 2
                 Y(i) = Y0(i) + If(Stage = 1, 0, If(Stage = 4, H, H / 2)) * Sl(i)
             Next i
-            Call MarchSlopes(C, Y(0), Y(1), Y(2), N0, NT, Den)
+            Try
+                Call MarchSlopes(C, Y(0), Y(1), Y(2), N0, NT, Den)
+            Catch ex As ApplicationException When C.Real
+                'a stage past the real gas's properties (as the steam tables') fails the step
+                Return False
+            End Try
             If InMach Then
                 If N0 <= 0 Or Den < 0 Then Return False
                 Sl = {Den / N0, 1, NT / N0}
@@ -527,13 +579,13 @@ Partial Module SolveMod
 
     ''' <summary>
     ''' Stagnation temperature (deg. R) of the gas leaving element e that entered it from node n: a
-    ''' pipe's outlet temperature at its flow (PipeState) when it carries heat, else n's.
+    ''' pipe's outlet temperature at its flow (PipeState) when it carries heat or a real gas (RealGas), else n's.
     ''' </summary>
     Private Function ElemOutletT(ByVal e As Integer, ByVal n As Integer) As Double
         Dim S As PipeStateInfo
         If ElemKind(e) <> 1 OrElse ElemMdot(e) = 0 Then Return NodeT(n)
         If PipeMethod = 7 Then Return If(PipeObj(ElemObj(e)).IsothermalTemperatureDegR > 0, PipeObj(ElemObj(e)).IsothermalTemperatureDegR, NodeT(n))
-        If PipeMethod = 6 OrElse PipeObj(ElemObj(e)).HeatTransferModel = 0 Then Return NodeT(n)
+        If PipeMethod = 6 OrElse PipeObj(ElemObj(e)).HeatTransferModel = 0 AndAlso Not RealGas(NodeP(n), NodeT(n)) Then Return NodeT(n)
         If PipeState(ElemObj(e), Math.Abs(ElemMdot(e)), NodeP(n), NodeT(n), ElemMdot(e) < 0, S) Then Return S.T0Out
         Return NodeT(n)
     End Function

@@ -167,7 +167,7 @@ Module SolveMod
     Private FluidSutherlandS As Double 'K
     Private FluidTc, FluidPc As Double 'deg. R, psia
     Private FluidLastP, FluidLastT As Double
-    Private FluidLast(4) As Double 'density, viscosity, specific heat and its ratio at FluidLastP and FluidLastT
+    Private FluidLast(5) As Double 'density, viscosity, specific heat and its ratio (and the steam tables' enthalpy) at FluidLastP and FluidLastT
 
     'Network
     Private NumNodes As Integer
@@ -615,14 +615,14 @@ Module SolveMod
     ''' Sutherland's viscosity.
     ''' </summary>
     Private Sub FluidState(ByVal P As Double, ByVal T As Double, ByRef Rho As Double, ByRef Mu As Double, ByRef Cp As Double, ByRef Gamma As Double)
-        Dim Modes() As Integer = {0, 4, 13, 14, 17}
-        Dim Res(4) As Double
+        Dim Modes() As Integer = {0, 4, 13, 14, 17, 3}
+        Dim Res(5) As Double
         Dim ErrNum, Phase As Integer
 
         If P <> FluidLastP Or T <> FluidLastT Then
             Select Case FluidSource
                 Case FluidSourceEnum.Steam
-                    ASMEMod97.CalcASME97Props(1, P, "", 2, T, "", 4, Modes, Res, FLUID.allowphaseEnum.allowphaseVaporOnly, ErrNum)
+                    ASMEMod97.CalcASME97Props(1, P, "", 2, T, "", 5, Modes, Res, FLUID.allowphaseEnum.allowphaseVaporOnly, ErrNum)
                     If ErrNum <> 0 Then Throw New ApplicationException("The steam tables give no properties at " & P.ToString("0.####") & " psia and " & (T - 459.67).ToString("0.##") & " deg. F (error " & ErrNum & ").")
                 Case FluidSourceEnum.Chempak
                     CPWCOMP.Var1Calc(CSng(P), CSng(T), 0)
@@ -711,6 +711,37 @@ Module SolveMod
             Rho2 = .GetDensityTableValue(k, TFluid)
             Return (Rho1 + (Rho2 - Rho1) * (PFluid - P1) / (P2 - P1)) * Convert_To_lbm_ft3(.DensityTableUnits)
         End With
+    End Function
+
+    ''' <summary>Z R of the working fluid (ft-lbf/lbm-R) at P (psia) and T (deg. R), from its density.</summary>
+    Private Function GasRz(ByVal P As Double, ByVal T As Double) As Double
+        Return P * 144 / (FluidDensity(P, T) * T)
+    End Function
+
+    ''' <summary>
+    ''' Specific enthalpy of the working fluid (Btu/lbm) at P (psia) and T (deg. R): the steam
+    ''' tables'; a fluid database gas's by the Generalized enthalpy model, of Redlich-Kwong or the
+    ''' three-parameter state model, cp T and its departure by the generalized virial correlation of
+    ''' GasZ's three-parameter form
+    ''' (Pitzer, Abbott), (h - cp T) / (R Tc) = Pr (B0 - Tr dB0/dTr + w (B1 - Tr dB1/dTr)),
+    ''' dB0/dTr = 0.675/Tr^2.6 and dB1/dTr = 0.722/Tr^5.2; any other's cp T.
+    ''' </summary>
+    Friend Function FluidEnthalpy(ByVal P As Double, ByVal T As Double) As Double
+        If FluidSource = FluidSourceEnum.Steam Then
+            Call FluidDensity(P, T)
+            Return FluidLast(5)
+        End If
+        If FluidSource <> FluidSourceEnum.Database Or SystemData.EnthalpyModel <> EnthalpyModelEnum.EnthalpyModelGeneralized Or (SystemData.StateModel <> StateModelEnum.StateModelRedlichKwong And SystemData.StateModel <> StateModelEnum.StateModelThreeParameter) Or FluidTc <= 0 Or FluidPc <= 0 Then Return GasCp() * T
+        Return GasCp() * T + P / FluidPc * (0.083 - 1.097 / (T / FluidTc) ^ 1.6 + FluidData.AcentricFactor * (0.139 - 0.894 / (T / FluidTc) ^ 4.2)) * FluidRg * FluidTc / FT_LBF_PER_BTU
+    End Function
+
+    ''' <summary>
+    ''' Whether the working fluid at P (psia), T (deg. R) is a real gas to the pipe marches: its Z,
+    ''' or its enthalpy less cp T over cp T, changes by more than 0.1 % from P to P/2 (else the
+    ''' perfect gas, whose march chokes at its sonic point, Mach 1).
+    ''' </summary>
+    Private Function RealGas(ByVal P As Double, ByVal T As Double) As Boolean
+        Return Math.Abs(GasRz(P / 2, T) / GasRz(P, T) - 1) > 0.001 Or Math.Abs(FluidEnthalpy(P / 2, T) - FluidEnthalpy(P, T)) > 0.001 * GasCp() * T
     End Function
 
     ''' <summary>Density of the working fluid (lbm/ft3) at P (psia) and T (deg. R).</summary>

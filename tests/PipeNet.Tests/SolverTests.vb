@@ -826,6 +826,82 @@ Public Class SolverTests
         Assert.True(CDbl(Cell("T Fluid Outlet")) < CDbl(Cell("T Fluid Inlet")))
     End Sub
 
+    ' Methane of the database (Redlich-Kwong and the Generalized enthalpy model, as System Properties
+    ' picks them; Tc 343.98 R, Pc 672.98 psia, w 0.011) from 1100 psia at 60 deg. F to 900 psia
+    ' through 3 mi of 6 in, relative roughness 0.0003, by the default Length March with Mach Number
+    ' Limits. Hand: a 1-D march in P (RK4, 400 steps) of continuity, momentum and h + V^2/2 = h0,
+    ' Z by Redlich-Kwong at each point (0.8613 in, 0.8828 out), f by Colebrook at each point's Re,
+    ' the database's cp and viscosity curves. The departure of the generalized virial correlation,
+    ' (h - cp T)/(R Tc) = Pr (0.083 - 1.097/Tr^1.6 + w (0.139 - 0.894/Tr^4.2)), cools the gas to
+    ' 50.21 deg. F (T0): 22.4017 lbm/s (Redlich-Kwong's departure: 50.00 deg. F, 22.4041); the
+    ' Reference model's cp T holds T0 at 60 deg. F: 22.2406 lbm/s (Z of the inlet held: 22.3726).
+    <Fact>
+    Public Sub RealGasTakesZAlongThePipeAndItsEnthalpyModel()
+        BuildTwoPressureModel(1100, 60, 15840, 0.5)
+        JctObj(JctIndexFromTag(2)).JPresKnown.Pressure = 900
+        SetPipeInWindow(Sub(f)
+                            f.CMB_FrictionType.SelectedIndex = f.CMB_FrictionType.AFTListGetIndex(1)
+                            f.TXT_Friction.Text = "0.0003"
+                            f.BTN_OK.PerformClick()
+                        End Sub)
+        Dialogs.Answer(Of SystemPropertiesForm_Arrow)(Sub(f)
+                                                          f.OPT_Database_RENVEVIAStandard.Checked = True
+                                                          f.LVW_AvailableFluids.Items.Cast(Of ListViewItem)().Single(Function(i) i.Text = "Methane").Selected = True
+                                                          f.BTN_Add.PerformClick()
+                                                          f.BTN_OK.PerformClick()
+                                                      End Sub)
+        Dialogs.AnswerMessage(DialogResult.Yes) ' air removed
+        Dialogs.AnswerMessage(DialogResult.Yes) ' the junctions take the methane
+        FORMMDI.MNU_AnalysisFluid()
+        Assert.Equal(EnthalpyModelEnum.EnthalpyModelGeneralized, SystemData.EnthalpyModel)
+        RunBy(Function(f) f.OPT_SolutionMethod_LengthMachLimits)
+        Assert.InRange(PipeResults(1).Mdot, 22.4017 * 0.9995, 22.4017 * 1.0005)
+        Assert.InRange(PipeResults(1).TStag2, 509.88 - 0.2, 509.88 + 0.2)
+
+        Dialogs.Answer(Of SystemPropertiesForm_Arrow)(Sub(f)
+                                                          f.CMB_EnthalpyModel.SelectedIndex = f.CMB_EnthalpyModel.AFTListGetIndex(EnthalpyModelEnum.EnthalpyModelReference)
+                                                          f.BTN_OK.PerformClick()
+                                                      End Sub)
+        Dialogs.Answer(Of GeneralOptionsForm)(Sub(g) g.BTN_OK.PerformClick()) ' the results cleared
+        FORMMDI.MNU_AnalysisFluid()
+        FORMMDI.MNU_AnalysisRun()
+        Assert.InRange(PipeResults(1).Mdot, 22.2406 * 0.999, 22.2406 * 1.001)
+        Assert.InRange(PipeResults(1).TStag2, 519.66, 519.68)
+    End Sub
+
+    ' Steam (ASME steam tables) from 250 psia at 560 deg. F to 150 psia through 200 ft of 0.1 ft,
+    ' smooth and adiabatic, by the default method. Hand: the 1-D march of the methane's test with the
+    ' IF97 density, viscosity and enthalpy (h0 = 1297.04 Btu/lbm at 250 psia and 560 deg. F): 0.89130
+    ' lbm/s, the outlet at 144.38 psia and 534.80 deg. F static (h 1292.95), its stagnation state
+    ' (h0) 543.67 deg. F; the inlet's Z = P/(rho R T) 0.9542 at 246.7 psia and 556.9 deg. F.
+    <Fact>
+    Public Sub SteamPipeTakesItsEnthalpyFromTheSteamTables()
+        BuildTwoPressureModel(250, 560, 200, 0.1)
+        JctObj(JctIndexFromTag(2)).JPresKnown.Pressure = 150
+        Dialogs.Answer(Of SystemPropertiesForm_Arrow)(Sub(f)
+                                                          f.OPT_Database_ASME.Checked = True
+                                                          f.BTN_OK.PerformClick()
+                                                      End Sub)
+        Dialogs.AnswerMessage(DialogResult.Yes)
+        FORMMDI.MNU_AnalysisFluid()
+        Dialogs.Answer(Of OutputPreferenceForm)(Sub(f)
+                                                    OutputSummaryTests.PickColumns(f, "ot2", "Enthalpy Stagnation Inlet", "Enthalpy Stagnation Outlet", "Enthalpy Static Outlet", "Compressibility Factor Inlet")
+                                                    f.BTN_OK.PerformClick()
+                                                End Sub)
+        FORMMDI.MNU_AnalysisOutput()
+        RunBy(Function(f) f.OPT_SolutionMethod_LengthMachLimits)
+
+        Assert.InRange(PipeResults(1).Mdot, 0.8913 * 0.999, 0.8913 * 1.001)
+        Assert.InRange(PipeResults(1).TStag2, 1003.34 - 0.1, 1003.34 + 0.1)
+        Assert.InRange(PipeResults(1).TStatic2, 994.47 - 0.1, 994.47 + 0.1)
+        Dim Grid As RENVEVIAGrid = FORMOutput.GRD_PipeOutput
+        Dim Near = Sub(Header As String, Hand As Double, Tol As Double) Assert.InRange(CDbl(Grid.TextMatrix(1, GraphOutputTests.ColumnOf(Grid, Header))), Hand - Tol, Hand + Tol)
+        Near("H Stag. In", 1297.04, 0.05)
+        Near("H Stag. Out", 1297.04, 0.05)
+        Near("H Static Out", 1292.95, 0.05)
+        Near("Z In", 0.9542, 0.0001)
+    End Sub
+
     ' A frictionless pipe with no fittings: J1 140 kPa (20.3053 psia) at 25 deg. C (536.67 R), P1
     ' 15 m of 40 mm with the friction model "Frictionless" set in its window, the branch J2, P2 10 m
     ' of 40 mm smooth, J3 125 kPa (18.1297 psia), Length March with Mach Number Limits. P1 loses no
