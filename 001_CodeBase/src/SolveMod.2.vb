@@ -253,11 +253,11 @@ Partial Module SolveMod
                 Case JctOutputParameters.OUT_JCT_TO_IN : Kind = ValueKindEnum.kTemperature : Return .TStagIn
                 Case JctOutputParameters.OUT_JCT_TO_OUT : Kind = ValueKindEnum.kTemperature : Return .TStagOut
                 Case JctOutputParameters.OUT_JCT_DTO : Kind = ValueKindEnum.kTempDiff : Return .TStagIn - .TStagOut
-                Case JctOutputParameters.OUT_JCT_H_IN : Kind = ValueKindEnum.kEnthalpy : Return Cp * .TStaticIn
-                Case JctOutputParameters.OUT_JCT_H_OUT : Kind = ValueKindEnum.kEnthalpy : Return Cp * .TStaticOut
-                Case JctOutputParameters.OUT_JCT_HO_IN : Kind = ValueKindEnum.kEnthalpy : Return Cp * .TStagIn
-                Case JctOutputParameters.OUT_JCT_HO_OUT : Kind = ValueKindEnum.kEnthalpy : Return Cp * .TStagOut
-                Case JctOutputParameters.OUT_JCT_DHO : Kind = ValueKindEnum.kEnthalpy : Return Cp * (.TStagIn - .TStagOut)
+                Case JctOutputParameters.OUT_JCT_H_IN : Kind = ValueKindEnum.kEnthalpy : Return FluidEnthalpy(.PStaticIn, .TStaticIn)
+                Case JctOutputParameters.OUT_JCT_H_OUT : Kind = ValueKindEnum.kEnthalpy : Return FluidEnthalpy(.PStaticOut, .TStaticOut)
+                Case JctOutputParameters.OUT_JCT_HO_IN : Kind = ValueKindEnum.kEnthalpy : Return FluidEnthalpy(.PStagIn, .TStagIn)
+                Case JctOutputParameters.OUT_JCT_HO_OUT : Kind = ValueKindEnum.kEnthalpy : Return FluidEnthalpy(.PStagOut, .TStagOut)
+                Case JctOutputParameters.OUT_JCT_DHO : Kind = ValueKindEnum.kEnthalpy : Return FluidEnthalpy(.PStagIn, .TStagIn) - FluidEnthalpy(.PStagOut, .TStagOut)
                 Case JctOutputParameters.OUT_JCT_MASS_FLOW : Kind = ValueKindEnum.kMassFlow : Return .MdotNet
                 Case JctOutputParameters.OUT_JCT_VOL_FLOW : Kind = ValueKindEnum.kVolFlow : Return SafeDiv(.MdotNet, .RhoIn)
                 Case JctOutputParameters.OUT_JCT_M_THRU : Kind = ValueKindEnum.kMassFlow : Return .MdotThru
