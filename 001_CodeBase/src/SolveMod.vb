@@ -1239,7 +1239,9 @@ Module SolveMod
 
     ''' <summary>
     ''' Starting pressures: the free nodes are relaxed to the conductance-weighted average of their
-    ''' neighbours (a linear network with the fixed pressures as boundaries).
+    ''' neighbours (a linear network with the fixed pressures as boundaries). A pump or compressor
+    ''' is no conductance there (its curve, not its ends' difference, sets its flow): its ends start
+    ''' at the pressures of their own sides.
     ''' </summary>
     Private Sub InitialPressureGuess()
         Dim Sweep, e, n As Integer
@@ -1264,6 +1266,7 @@ Module SolveMod
 
     Private Function ElementConductance(ByVal e As Integer) As Double
         Dim R As Double
+        If ElemKind(e) = 3 Then Return 0
         If ElemKind(e) = 1 Then
             With PipeObj(ElemObj(e))
                 R = 0.02 * .LengthTotalFeet / Math.Max(.IDFeet(diaChangeEnum.diaSolverReduced), 0.000001) + ElemK(e)
@@ -2012,8 +2015,9 @@ Module SolveMod
                     dP(i) = -Res(i)
                     If Jac(i, i) = 0 Then Jac(i, i) = -0.000000000001
                 Next i
+                'a singular Jacobian (BuildNetwork found every part joined, but this iterate's choked pipes or closed valves cut one off) has not converged
                 If Not SolveLinear(Jac, dP, NumEqn) Then
-                    SolverError = SolverErrorEnum.NETWORK_ERROR
+                    SolverError = SolverErrorEnum.NOT_CONVERGED
                     Exit Sub
                 End If
                 'damping keeps pressures positive and steps within 30 percent

@@ -392,13 +392,26 @@ Public Class SolverTests
     ' upstream end of pipe 1 choked backwards, stepped past J1's pressure again and again.
     <Fact>
     Public Sub CompressorCurveBetweenShortWidePipesSolves()
+        BuildCompressorBetweenPipes(30, 32, "1", "1", {"0", "6", "0.1", "5.6", "0.2", "4.4", "0.3", "2.4", "0.35", "1.1"})
+
+        RunBy(Function(f) f.OPT_SolutionMethod_LengthMachLimits)
+
+        Dim Grid As RENVEVIAGrid = FORMOutput.GRDLST_Summary(OutputForm.summarygridEnum.summarygridPump)
+        Assert.InRange(CDbl(Grid.TextMatrix(1, GraphOutputTests.ColumnOf(Grid, "Mass Flow"))), 0.316228 * 0.999, 0.316228 * 1.001)
+        Assert.InRange(PipeResults(2).Mdot, 0.316228 * 0.999, 0.316228 * 1.001)
+    End Sub
+
+    ' The compressor model (BuildJunctionModel) with J1 at P1 and J3 at P3 psia, both pipes Length
+    ' ft long and ID ft across in their windows, and the compressor's curve typed in its curve
+    ' window (Points: flow in lbm/sec and rise in psid, pair by pair). Returns the compressor's index.
+    Friend Shared Function BuildCompressorBetweenPipes(ByVal P1 As Single, ByVal P3 As Single, ByVal Length As String, ByVal ID As String, ByVal Points As String()) As Integer
         Dim j As Integer = BuildJunctionModel(JunctionTypeEnum.PUMP, 1)
-        JctObj(JctIndexFromTag(1)).JPresKnown.Pressure = 30
-        JctObj(JctIndexFromTag(3)).JPresKnown.Pressure = 32
+        JctObj(JctIndexFromTag(1)).JPresKnown.Pressure = P1
+        JctObj(JctIndexFromTag(3)).JPresKnown.Pressure = P3
         For p As Integer = 1 To 2
             Dialogs.Answer(Of PipeForm)(Sub(f)
-                                            f.TXT_Length.Text = "1"
-                                            f.TXT_InnerDiameter.Text = "1"
+                                            f.TXT_Length.Text = Length
+                                            f.TXT_InnerDiameter.Text = ID
                                             f.BTN_OK.PerformClick()
                                         End Sub)
             FORMWorkspace.WorkspacePipeIndex = p
@@ -407,13 +420,27 @@ Public Class SolverTests
         SolverEntryTests.SetCurveInWindow(Of PumpForm)(j, Sub(f)
                                                             f.BTN_PumpConfig.PerformClick()
                                                             f.BTN_OK.PerformClick()
-                                                        End Sub, {New String() {"0", "6"}, New String() {"0.1", "5.6"}, New String() {"0.2", "4.4"}, New String() {"0.3", "2.4"}, New String() {"0.35", "1.1"}})
+                                                        End Sub, Enumerable.Range(0, Points.Length \ 2).Select(Function(i) Points.Skip(2 * i).Take(2).ToArray()).ToArray())
+        Return j
+    End Function
+
+    ' Compressor J2 on the curve typed in its window, (0, 5), (0.1, 4.7), (0.2, 3.8), (0.3, 2.3)
+    ' (lbm/sec, psid; fitted 5 - 30 Q^2), between J1 at 20 psia and 75 deg. F and J3 at 23 psia
+    ' through pipes of 1.5 ft x 0.8 ft, by a new model's method. Hand (Fanno flow, Colebrook
+    ' smooth: Re 33380 and 32380, f 0.02290 and 0.02307; the compressor heating the gas
+    ' isentropically): 0.258197 lbm/s, J2 19.999988 -> 23.000011 psia, a rise of 3.000023 psid.
+    ' The run stopped at "no flow path": the first guess took the compressor for a resistance, so
+    ' both pipes started choked, and the iterates swung about J1 and J3 until both choked toward
+    ' the compressor (a singular Jacobian).
+    <Fact>
+    Public Sub CompressorCurveBetweenShorterPipesSolves()
+        Dim j As Integer = BuildCompressorBetweenPipes(20, 23, "1.5", "0.8", {"0", "5", "0.1", "4.7", "0.2", "3.8", "0.3", "2.3"})
+        JctObj(JctIndexFromTag(1)).JPresKnown.Temperature = 75
 
         RunBy(Function(f) f.OPT_SolutionMethod_LengthMachLimits)
 
-        Dim Grid As RENVEVIAGrid = FORMOutput.GRDLST_Summary(OutputForm.summarygridEnum.summarygridPump)
-        Assert.InRange(CDbl(Grid.TextMatrix(1, GraphOutputTests.ColumnOf(Grid, "Mass Flow"))), 0.316228 * 0.999, 0.316228 * 1.001)
-        Assert.InRange(PipeResults(2).Mdot, 0.316228 * 0.999, 0.316228 * 1.001)
+        Assert.InRange(PipeResults(1).Mdot, 0.258197 * 0.9999, 0.258197 * 1.0001)
+        Assert.InRange(JctResults(j).PStagOut - JctResults(j).PStagIn, 3.000023 - 0.0001, 3.000023 + 0.0001)
     End Sub
 
     ' Two compressors in parallel, each rising 3 - 100 q^2 psid (q lbm/sec) at its curve's speed,

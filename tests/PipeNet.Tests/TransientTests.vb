@@ -606,12 +606,16 @@ Public Class TransientTests
 
         FORMMDI.MNU_AnalysisRun()
 
+        AssertWrittenFlows({0.0028418, 0.0024306, 0.0019942, 0.0015139, 0.0010515}, 0.001)
+    End Sub
+
+    ''' <summary>No message, and pipe 2's flows at the written steps the hand values Hand, each to Tol of itself.</summary>
+    Private Shared Sub AssertWrittenFlows(ByVal Hand() As Double, ByVal Tol As Double)
         Assert.Empty(Dialogs.Messages)
         Dim Flows() As Single = WrittenFlows(2)
-        Dim Hand() As Double = {0.0028418, 0.0024306, 0.0019942, 0.0015139, 0.0010515}
-        Assert.Equal(5, Flows.Length - 1)
-        For i As Integer = 0 To 4
-            Assert.InRange(Flows(i + 1), Hand(i) * 0.999, Hand(i) * 1.001)
+        Assert.Equal(Hand.Length, Flows.Length - 1)
+        For i As Integer = 0 To Hand.Length - 1
+            Assert.InRange(Flows(i + 1), Hand(i) * (1 - Tol), Hand(i) * (1 + Tol))
         Next
     End Sub
 
@@ -706,6 +710,28 @@ Public Class TransientTests
             Next
         Next
         Assert.Empty(Dialogs.Messages)
+    End Sub
+
+    ' Compressor J2 on the curve typed in its window, (0, 9), (0.1, 8.2), (0.2, 5.8), (0.3, 1.8)
+    ' (lbm/sec, psid; fitted 9 - 80 Q^2), between J1 (air at 68 deg. F), whose pressure falls from
+    ' 40 psia at 0 s to 38 at 3 s by the table on its window, and J3 at 43 psia through pipes of 2
+    ' ft x 0.8 ft; a time simulation 0 to 1 s in steps of 0.25 s. Hand (Fanno flow, Colebrook
+    ' smooth, the compressor heating the gas isentropically; rises of 3.000017 to 3.666682 psid on
+    ' the curve): 0.273861, 0.270030, 0.266145, 0.262202, 0.258199 lbm/s. The run stopped at 1 s
+    ' (J1 39.33333 psia) at "no flow path", as a steady run at that pressure did.
+    <Fact>
+    Public Sub CompressorCurveBetweenShortWidePipesSolvesEachStep()
+        SolverTests.BuildCompressorBetweenPipes(40, 43, "2", "0.8", {"0", "9", "0.1", "8.2", "0.2", "5.8", "0.3", "1.8"})
+        Dialogs.Answer(Of PressureJctForm)(Sub(f)
+                                               FillTable(f.GRD_TransientData_FirstTransient, "0", "40", "3", "38")
+                                               f.BTN_OK.PerformClick()
+                                           End Sub)
+        FORMWorkspace.WorkspaceJctIndex = JctIndexFromTag(1)
+        OpenSpecWindow()
+
+        RunInStepsOf("0.25", AddressOf FORMMDI.MNU_AnalysisTime)
+
+        AssertWrittenFlows({0.273861, 0.27003, 0.266145, 0.262202, 0.258199}, 0.0001)
     End Sub
 
     ''' <summary>Steps of TimeStep seconds to 1 s set in the Transient Control window that Menu opens, then Analysis, Run.</summary>
