@@ -89,8 +89,8 @@ End Sub
 		' subsets of it.
 		Dim NumberOfPipes As Integer = FORMOutput.GRDLST_JunctionOutput(0).Rows - 1
 
-		' Time step index for the slider position: slider 3 at Frequency 10 reads step 30.
-		Dim AllTimeSteps As Integer = FORMOutput.SLD_TimeStep.Value * COMPDATA.TransientControl.Frequency
+		' The time step the tables show (the slider's, after a time simulation; -1 after a steady run).
+		Dim AllTimeSteps As Integer = OutputTimeStep
 
 		Dim bOpenedMultiScenFiles As Boolean
 		' Scenario output files are opened unless the view is All0_View0 and the analysis is not
@@ -240,7 +240,7 @@ End Sub
 		
 		Dim NumberOfPipes As Integer = FORMOutput.GRD_PipeOutput.Rows - 1
 
-		Dim AllTimeSteps As Integer = FORMOutput.SLD_TimeStep.Value * COMPDATA.TransientControl.Frequency
+		Dim AllTimeSteps As Integer = OutputTimeStep
 
 		Dim bOpenedMultiScenFiles As Boolean
 		If COMPDATA.OutputData.MultiScenDisplay = MutliScenEnum.All0_View0 And FORMMDI.AnalysisType <> AnalysisTypeEnum.analysisTypeTransientXTS Then
@@ -366,8 +366,8 @@ End Sub
                 strUnits = COMPDATA.OutputData.DisplayOrderPumpSum(Me.DisplayOrderIndex).OutputDisplayUnits
                 COMPDATA.OutputData.DisplayOrderPumpSum(Me.DisplayOrderIndex).OutputDisplayUnits = sNewUnits
                 i = COMPDATA.OutputData.DisplayOrderPumpSum(Me.DisplayOrderIndex).ParamID
-                nSteps = FORMOutput.SLD_TimeStep.Value * COMPDATA.TransientControl.Frequency
-                TimeDelta = FORMOutput.SLD_TimeStep.Value * COMPDATA.TransientControl.Frequency
+                nSteps = OutputTimeStep
+                TimeDelta = OutputTimeStep
                 NumberOfUsedVars = 1
                 nSummaryType = 0
             Case OutputForm.summarygridEnum.summarygridValve
@@ -375,8 +375,8 @@ End Sub
                 strUnits = COMPDATA.OutputData.DisplayOrderValveSum(Me.DisplayOrderIndex).OutputDisplayUnits
                 COMPDATA.OutputData.DisplayOrderValveSum(Me.DisplayOrderIndex).OutputDisplayUnits = sNewUnits
                 i = COMPDATA.OutputData.DisplayOrderValveSum(Me.DisplayOrderIndex).ParamID
-                nSteps = FORMOutput.SLD_TimeStep.Value * COMPDATA.TransientControl.Frequency
-                TimeDelta = FORMOutput.SLD_TimeStep.Value * COMPDATA.TransientControl.Frequency
+                nSteps = OutputTimeStep
+                TimeDelta = OutputTimeStep
                 NumberOfUsedVars = 1
                 nSummaryType = 0
             Case OutputForm.summarygridEnum.summarygridHex
@@ -384,8 +384,8 @@ End Sub
                 strUnits = COMPDATA.OutputData.DisplayOrderHexSum(Me.DisplayOrderIndex).OutputDisplayUnits
                 COMPDATA.OutputData.DisplayOrderHexSum(Me.DisplayOrderIndex).OutputDisplayUnits = sNewUnits
                 i = COMPDATA.OutputData.DisplayOrderHexSum(Me.DisplayOrderIndex).ParamID
-                nSteps = FORMOutput.SLD_TimeStep.Value * COMPDATA.TransientControl.Frequency
-                TimeDelta = FORMOutput.SLD_TimeStep.Value * COMPDATA.TransientControl.Frequency
+                nSteps = OutputTimeStep
+                TimeDelta = OutputTimeStep
                 NumberOfUsedVars = 1
                 nSummaryType = 0
             Case OutputForm.summarygridEnum.summarygridTank
@@ -393,8 +393,8 @@ End Sub
                 strUnits = COMPDATA.OutputData.DisplayOrderTankSum(Me.DisplayOrderIndex).OutputDisplayUnits
                 COMPDATA.OutputData.DisplayOrderTankSum(Me.DisplayOrderIndex).OutputDisplayUnits = sNewUnits
                 i = COMPDATA.OutputData.DisplayOrderTankSum(Me.DisplayOrderIndex).ParamID
-                nSteps = FORMOutput.SLD_TimeStep.Value * COMPDATA.TransientControl.Frequency
-                TimeDelta = FORMOutput.SLD_TimeStep.Value * COMPDATA.TransientControl.Frequency
+                nSteps = OutputTimeStep
+                TimeDelta = OutputTimeStep
                 NumberOfUsedVars = 1
                 nSummaryType = 0
             Case OutputForm.summarygridEnum.summarygridPumpTrans
@@ -446,7 +446,7 @@ End Sub
         If strUnits = sNewUnits Then Exit Sub
 
         ' For the steady summaries nSteps and TimeDelta are equal, so this runs once, at the
-        ' slider's time step. For the transient ones it walks every saved step from 0 to
+        ' time step the tables show. For the transient ones it walks every saved step from 0 to
         ' TotalTimeSteps.
         For mnRowData = nSteps To TimeDelta Step NumberOfUsedVars
             Dim Fill As Action = Sub()

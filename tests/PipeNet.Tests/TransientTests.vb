@@ -157,6 +157,29 @@ Public Class TransientTests
         Assert.Equal(CDbl(Grid.TextMatrix(1, Col)), Flow * 3600, 4)
     End Sub
 
+    ' The time simulation, then a steady run at the table's first 20 psia, then the pipe's mass
+    ' flow set to lbm/hr and junction 1's P Stag. In to kPa: the steady run's HandMassFlow(0) x
+    ' 3600 = 0.1584 lbm/hr and 20 x 6.894757 = 137.9 kPa, not the last step's 0.0344 and 110.3.
+    <Fact>
+    Public Sub UnitChangeAfterASteadyRerunShowsTheSteadyResults()
+        BuildFallingPressureModel()
+        SetTimes(0.1, 2)
+        FORMMDI.MNU_AnalysisRun()
+        FORMMDI.MNU_AnalysisTime()
+        FORMMDI.MNU_AnalysisRun()
+        For Each Table As Object() In {New Object() {FORMOutput.GRD_PipeOutput, "Mass Flow Rate", "lbm/hr", HandMassFlow(0) * 3600}, New Object() {FORMOutput.GRDLST_JunctionOutput(0), "P Stag. In", "kPa", 20 * 6.894757}}
+            Dim Grid As RENVEVIAGrid = CType(Table(0), RENVEVIAGrid)
+            Dim Col As Integer = GraphOutputTests.ColumnOf(Grid, CStr(Table(1)))
+            Dialogs.Answer(Of UnitChangeForm)(Sub(f)
+                                                  f.LST_Units.SelectedIndex = f.LST_Units.Items.Cast(Of Object).ToList().FindIndex(Function(u) u.ToString() = CStr(Table(2)))
+                                                  f.BTN_OK.PerformClick()
+                                              End Sub)
+            GraphOutputTests.ClickCell(Grid, 0, Col)
+            Grid.GetType().GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Grid, {EventArgs.Empty})
+            Assert.InRange(CDbl(Grid.TextMatrix(1, Col)), CDbl(Table(3)) * 0.99, CDbl(Table(3)) * 1.01)
+        Next
+    End Sub
+
     ''' <summary>The falling-pressure model run from 0 to 1 s, then Graph Results: its pipe's profile animated from the output file.</summary>
     Private Shared Sub ShowAnimatedProfile(ByVal TimeStep As Single, ByVal Frequency As Integer)
         BuildFallingPressureModel()
