@@ -1,4 +1,4 @@
-' Stand-in for the optimiser DLL DOCDiscr.dll (DOC, the discrete design step): a neighbour search over the discrete candidates.
+' Stand-in for the optimiser DLL DOCDiscr.dll (DOC, the discrete design step): every design of the discrete candidates when the caller's branch and bound store holds them, else a neighbour search.
 Option Strict On
 Option Explicit On
 
@@ -15,8 +15,10 @@ Public Module DocDiscrDll
     ''' optimum XZRO, each discrete variable on its nearest candidate; on return IGOTO 1 asks for Obj
     ''' and G at X, IGOTO 0 says the search is over with X, Obj, G and FBST at the best design.
     ''' IDISCR(i) and IDISCR(i + NDV) give the first and last 1-based place in DISCRT of variable
-    ''' i's candidates (IDISCR(i) = 0 keeps the variable at its XZRO value). IPRM(19) is 0 when an
-    ''' evaluation is asked for and -1 when not. The other arguments are not used.
+    ''' i's candidates (IDISCR(i) = 0 keeps the variable at its XZRO value). XBND, NRXBND rows by
+    ''' NCXBND columns, is the caller's branch and bound store: when the candidates make no more
+    ''' designs than it has columns, every design is tried. IPRM(19) is 0 when an evaluation is
+    ''' asked for and -1 when not. The other arguments are not used.
     ''' </summary>
     Public Sub DOC(ByRef IGOTO As Integer, ByRef IPRINT As Integer, ByRef X As Double, ByRef XZRO As Double, ByRef XL As Double, ByRef XU As Double, ByRef NDV As Integer, ByRef NCON As Integer, ByRef FZRO As Double, ByRef GZRO As Double, ByRef IDISCR As Integer, ByRef DISCRT As Double, ByRef XBND As Double, ByRef NRXBND As Integer, ByRef NCXBND As Integer, ByRef BX As Double, ByRef IBX As Integer, ByRef BXL As Double, ByRef BXU As Double, ByRef XBST As Double, ByRef WK As Double, ByRef NRWK As Integer, ByRef IWK As Integer, ByRef NRIWK As Integer, ByRef G As Double, ByRef RPRM As Double, ByRef IPRM As Integer, ByRef Obj As Double, ByRef NDVT As Integer, ByRef IFIL As Integer, ByRef IPRDOC As Integer, ByRef II As Integer, ByRef JJ As Integer, ByRef j As Integer, ByRef k As Integer, ByRef FBST As Double, ByRef CTSAV As Double, ByRef ICYC As Integer, ByRef NSEP As Integer, ByRef NOPT As Integer, ByRef FBST1 As Double, ByRef IFATHM As Integer, ByRef icount As Integer, ByRef NODES1 As Integer, ByRef NODEST As Integer, ByRef NODE1 As Integer, ByRef NODE2 As Integer, ByRef N1 As Integer)
         If NDV <= 0 Then
@@ -25,7 +27,7 @@ Public Module DocDiscrDll
             Return
         End If
         If IGOTO = 0 OrElse Search Is Nothing Then
-            Search = New DiscreteSearch(NDV, XZRO, XL, XU, IDISCR, DISCRT)
+            Search = New DiscreteSearch(NDV, XZRO, XL, XU, IDISCR, DISCRT, NCXBND)
             Search.WriteTrial(X)
             IGOTO = 1
             SetAt(IPRM, 18, 0)
@@ -42,10 +44,12 @@ Public Module DocDiscrDll
 End Module
 
 ''' <summary>
-''' Neighbour search over discrete candidates: from the start design, each discrete variable is
-''' moved one candidate up and one down in turn; a move giving a better design (less constraint
-''' violation first, then a lower objective) is kept. The search ends after a full sweep with no
-''' gain, or when the evaluation budget is spent.
+''' Search over discrete candidates, a design being better for less constraint violation first,
+''' then a lower objective. When the candidates make no more designs than MaxDesigns, every one is
+''' tried after the start design (the branch and bound tree in full), so the best is found.
+''' Otherwise a neighbour search: from the start design, each discrete variable is moved one
+''' candidate up and one down in turn and a better design is kept; it ends after a full sweep with
+''' no gain, or when the evaluation budget is spent.
 ''' </summary>
 Friend Class DiscreteSearch
 
@@ -63,9 +67,13 @@ Friend Class DiscreteSearch
     Private MovesSinceGain As Integer
     Private Evaluations As Integer
     Private ReadOnly MaxEvaluations As Integer
+    Private ReadOnly DesignCount As Long
+    Private StartDesign As Long
+    Private NextDesign As Long
 
-    Friend Sub New(ByVal NDV As Integer, ByRef XZRO As Double, ByRef XL As Double, ByRef XU As Double, ByRef IDISCR As Integer, ByRef DISCRT As Double)
+    Friend Sub New(ByVal NDV As Integer, ByRef XZRO As Double, ByRef XL As Double, ByRef XU As Double, ByRef IDISCR As Integer, ByRef DISCRT As Double, ByVal MaxDesigns As Integer)
         NumVariables = NDV
+        DesignCount = 1
         ReDim Candidates(NDV - 1)
         ReDim BaseX(NDV - 1)
         ReDim BaseChoice(NDV - 1)
@@ -93,12 +101,16 @@ Friend Class DiscreteSearch
                 Next
                 BaseChoice(i) = Nearest
                 BaseX(i) = Candidates(i)(Nearest)
+                ' The start design's place in the order the designs are tried (variable 1 fastest).
+                StartDesign += Nearest * DesignCount
+                DesignCount = Math.Min(DesignCount * Candidates(i).Length, CLng(MaxDesigns) + 1)
             End If
         Next
         TrialX = CType(BaseX.Clone(), Double())
         TrialChoice = CType(BaseChoice.Clone(), Integer())
         MaxEvaluations = 100 * (NDV + 1)
-        DotOutput.WriteLine("Discrete neighbour search: " & NDV & " design variables")
+        If DesignCount > MaxDesigns Then DesignCount = 0
+        DotOutput.WriteLine(If(DesignCount > 0, "Discrete search of all " & DesignCount & " designs: ", "Discrete neighbour search: ") & NDV & " design variables")
     End Sub
 
     Friend Sub WriteTrial(ByRef X As Double)
@@ -124,8 +136,24 @@ Friend Class DiscreteSearch
             DotOutput.WriteLine("Evaluation " & Evaluations & ": objective " & Obj.ToString() & ", largest constraint violation " & V.ToString())
         End If
 
+        ' Next design of them all, the start design skipped.
+        Do While NextDesign < DesignCount
+            Dim Place As Long = NextDesign
+            NextDesign += 1
+            If Place = StartDesign Then Continue Do
+            For i As Integer = 0 To NumVariables - 1
+                If Candidates(i) IsNot Nothing Then
+                    TrialChoice(i) = CInt(Place Mod Candidates(i).Length)
+                    TrialX(i) = Candidates(i)(TrialChoice(i))
+                    Place \= Candidates(i).Length
+                End If
+            Next
+            WriteArray(X, TrialX)
+            Return True
+        Loop
+
         ' Next neighbour: variable Direction \ 2, one candidate up (even) or down (odd).
-        Do While Evaluations < MaxEvaluations AndAlso MovesSinceGain < 2 * NumVariables
+        Do While DesignCount = 0 AndAlso Evaluations < MaxEvaluations AndAlso MovesSinceGain < 2 * NumVariables
             Dim Index As Integer = Direction \ 2
             Dim Move As Integer = If(Direction Mod 2 = 0, 1, -1)
             Direction = (Direction + 1) Mod (2 * NumVariables)

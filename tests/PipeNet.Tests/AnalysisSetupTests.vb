@@ -803,7 +803,7 @@ Public Class AnalysisSetupTests
 
     ' Database, Cost Database, New for the internal database, its Pipe Materials tab; Act, then
     ' Export unless told not, and Close (an offer to save answered OK, which saves nothing).
-    Private Shared Sub OpenCostDatabaseWindow(ByVal Act As Action(Of CostDatabaseForm), Optional ByVal Export As Boolean = True)
+    Friend Shared Sub OpenCostDatabaseWindow(ByVal Act As Action(Of CostDatabaseForm), Optional ByVal Export As Boolean = True)
         Dialogs.Answer(Of CostDatabaseForm)(
             Sub(frm)
                 frm.BTN_New.PerformClick()
@@ -828,7 +828,7 @@ Public Class AnalysisSetupTests
     End Sub
 
     ' Node selected, New material cost, its Per row set to Length and its cost row to Cost.
-    Private Shared Sub TypeLengthCost(ByVal frm As CostDatabaseForm, ByVal Node As TreeNode, ByVal Cost As String)
+    Friend Shared Sub TypeLengthCost(ByVal frm As CostDatabaseForm, ByVal Node As TreeNode, ByVal Cost As String)
         frm.TVW_Materials.SelectedNode = Node
         frm.BTN_NewMaterialCost.PerformClick()
         frm.GRD_MaterialCosts.StartEditing(8, 1)

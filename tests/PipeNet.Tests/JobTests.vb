@@ -278,12 +278,21 @@ Public Class JobTests
         SystemData.NumberOfProjectFluids = 1
         SolutionData.SolutionMethod = 7
         SolutionData.IsothermalTemperatureUnits = "None"
+        Return SizeOnTheSizingPanel(Sub(o) Objective(o).Checked = True, BeforeRun)
+    End Function
+
+    ''' <summary>
+    ''' The model set up (the checklist updated), sized discrete for the objective Objective picks
+    ''' on the sizing panel; BeforeRun, when given, acts just before Analysis > Run. Returns the
+    ''' report's lines.
+    ''' </summary>
+    Private Shared Function SizeOnTheSizingPanel(ByVal Objective As Action(Of SizingObjectiveUC), Optional ByVal BeforeRun As Action = Nothing) As List(Of String)
         SetModelStatus(False, True, False)
         ' Automatic sizing is a licensed module: the test starts behind its check.
         FORMMDI.APS_ANS_SizingMode = aps_ans_sizingmodeEnum.aps_ans_sizingmodeNetwork
         Dim PageShown = Function() FORMSizingPanel.SplitContainerControl1.Panel1.Controls(0)
         FORMMDI.SetActiveForm(FORMSizingPanel)
-        Objective(CType(PageShown(), SizingObjectiveUC)).Checked = True
+        Objective(CType(PageShown(), SizingObjectiveUC))
         For Page As Integer = 1 To 4
             FORMSizingPanel.BTN_ButtonPanelRight.PerformClick()
         Next
@@ -324,6 +333,115 @@ Public Class JobTests
         Assert.Equal(1.049 / 12, PipeObj(2).IDFeet(diaChangeEnum.diaSolver), 3)
         Assert.Contains("Total Cost Of Items In Sizing (Initial Design) = 71,292  lbm", Lines)
         Assert.Contains("Total Cost Of Items In Sizing = 19,393  lbm", Lines)
+    End Sub
+
+    ''' <summary>
+    ''' Air from J1 (30 psia, 70 deg. F) by pipe 1 (400 ft) to the branch J2, on by pipe 2 (250 ft)
+    ''' to J3, which takes 0.05 lbm/s out, and by pipe 3 (300 ft), the branch J4 and pipe 4 (200 ft)
+    ''' to J5, which takes 0.02 lbm/s out; each pipe steel 4 inch Schedule 40 in its window, sized
+    ''' among the steel 1, 2 and 4 inch Schedule 40 sizes, discrete, with at most 50 ft/s in every
+    ''' pipe and at least 29.25 psia stagnation at pipe 4's outlet, for the objective Objective picks
+    ''' (SizeOnTheSizingPanel). Returns the report's lines.
+    ''' </summary>
+    Private Shared Function SizeSteelTree(ByVal Objective As Action(Of SizingObjectiveUC)) As List(Of String)
+        Dim Api As New AFTAPI.AFTAPIService
+        Dim Types() As JunctionTypeEnum = {JunctionTypeEnum.PRESSURE_KNOWN, JunctionTypeEnum.BRANCH, JunctionTypeEnum.FLOW_KNOWN, JunctionTypeEnum.BRANCH, JunctionTypeEnum.FLOW_KNOWN}
+        For k As Integer = 1 To 5
+            Assert.Equal("", Api.AFTAPIAddJctByCoords(Types(k - 1), k, {100, 300, 500, 300, 300}(k - 1), {100, 100, 100, 300, 500}(k - 1)))
+        Next
+        For Each Pipe As Integer() In {New Integer() {1, 1, 2}, New Integer() {2, 2, 3}, New Integer() {3, 2, 4}, New Integer() {4, 4, 5}}
+            Assert.Equal("", Api.AFTAPIAddPipe(Pipe(0), Pipe(1), Pipe(2)))
+        Next
+        AutoConnectAll(False)
+        ReDim SystemData.ProjectFluid(1)
+        SystemData.ProjectFluid(1) = New CFluid
+        SystemData.ProjectFluid(1).FluidName = "air"
+        SystemData.NumberOfProjectFluids = 1
+        SolutionData.SolutionMethod = 7
+        SolutionData.IsothermalTemperatureUnits = "None"
+        With JctObj(JctIndexFromTag(1)).JPresKnown
+            .Pressure = 30 : .PressureUnits = "psia" : .Temperature = 70 : .TemperatureUnits = "deg. F"
+        End With
+        For Each Flow As String() In {New String() {"3", "0.05"}, New String() {"5", "0.02"}}
+            SolverTests.SetInWindow(Of FlowJctForm)(JctIndexFromTag(CInt(Flow(0))), Sub(f)
+                                                                                    f.OPT_Location_Outflow.Checked = True
+                                                                                    f.TXT_Flow.Text = Flow(1)
+                                                                                    Change_ComboBox_ListIndex(f.CMB_FlowUnits, "lbm/sec", False, False, False)
+                                                                                    Change_ComboBox_ListIndex(f.CMB_Fluid, "air", False, False, False)
+                                                                                    f.BTN_OK.PerformClick()
+                                                                                End Sub)
+        Next
+        Dim Steel As CPipeMaterial = PipeMaterialList(1)
+        SetDiscreteRange(Steel.PipeSize(1).PipeType(1).ID / 12, Steel.PipeSize(2).PipeType(1).ID / 12, Steel.PipeSize(3).PipeType(1).ID / 12)
+        PipeSizeRange(1).Material = Steel.Name
+        For s As Integer = 1 To 3
+            PipeSizeRange(1).DiscreteSizeList(s).MSize = Steel.PipeSize(s).Name
+            PipeSizeRange(1).DiscreteSizeList(s).MType = Steel.PipeSize(s).PipeType(1).Name
+        Next
+        AddRangeSetCostDB(1, "%ALL%")
+        PipeConstraints.ConstraintSet(PipeConstraints.CreateConstraintSet("Speed")).AddConstraintParam(CConstraintManager.pipeconstEnums.CNPIPE_MAX_VEL, "", 50, "feet/sec")
+        PipeConstraints.ConstraintSet(PipeConstraints.CreateConstraintSet("Outlet")).AddConstraintParam(CConstraintManager.pipeconstEnums.CNPIPE_MIN_P_OUTLET_STAG, "", 29.25, "psia")
+        For p As Integer = 1 To 4
+            Dialogs.Answer(Of PipeForm)(Sub(frm)
+                                            Change_ComboBox_ListIndex(frm.CMB_Material, "Steel - ANSI", False, False, False)
+                                            Change_ComboBox_ListIndex(frm.CMB_Size, "4 inch", False, False, False)
+                                            Change_ComboBox_ListIndex(frm.CMB_Type, "Schedule 40", False, False, False)
+                                            frm.BTN_OK.PerformClick()
+                                        End Sub)
+            FORMWorkspace.WorkspacePipeIndex = PipeIndexFromTag(p)
+            OpenSpecWindow()
+            With PipeObj(PipeIndexFromTag(p))
+                .LengthUnits = "feet" : .AddLengthSegment({400, 250, 300, 200}(p - 1)) : .IsPipeDefined(True)
+                .OptimizeFlag = optlevelEnum.optlevelDiscrete : .PipeSizeRangeName = "Range"
+                .AddConstraint("Speed")
+                If p = 4 Then .AddConstraint("Outlet")
+            End With
+        Next
+        Return SizeOnTheSizingPanel(Objective)
+    End Function
+
+    ' The tree above sized for the least pipe weight. Hand, each of the 81 designs by an adiabatic
+    ' march of each pipe with Colebrook (roughness 0.0018 in., air's viscosity 1.822E-5 Pa-s at 70
+    ' deg. F) and the weights of SizingForTheLeastPipeWeightWeighsTheSteel: a 1 inch pipe 1 or 2
+    ' runs faster than 50 ft/s (76 and 54 ft/s); the lightest design, 2/2/2/1 inch (3,810 lbm),
+    ' leaves 29.09 psia at pipe 4's outlet; the lightest that meets both, 2/2/2/2 inch, weighs 1150
+    ' x 3.6568 = 4,205 lbm, at 19.9 ft/s at most and 29.59 psia. A search stepping one pipe a size
+    ' at a time stops on 4/2/2/1 inch (6,668 lbm): 2/2/2/2 needs pipes 1 and 4 to move together.
+    <Fact>
+    Public Sub SizingForTheLeastPipeWeightFindsTheLightestTreeDesign()
+        Dim Lines As List(Of String) = SizeSteelTree(Sub(o) o.OPT_Obj_PipeWeight.Checked = True)
+        Assert.Equal({2.067, 2.067, 2.067, 2.067}, Enumerable.Range(1, 4).Select(Function(p) Math.Round(PipeObj(PipeIndexFromTag(p)).IDFeet(diaChangeEnum.diaSolver) * 12, 3)))
+        Assert.InRange(PipeResults(PipeIndexFromTag(4)).PStag2, 29.58, 29.6)
+        Assert.Contains("Total Cost Of Items In Sizing = 4205  lbm", Lines)
+    End Sub
+
+    ' The tree above sized for the least material cost: 5, 14 and 18 dollars a foot for the steel 1,
+    ' 2 and 4 inch pipe, typed in Database, Cost Database (New, for the internal database), saved
+    ' and made available and connected when asked, just before. Hand (the 20 of the 81 designs that
+    ' meet both requirements): 4/2/2/1 inch costs 400 x 18 + 550 x 14 + 200 x 5 = 15,900 dollars,
+    ' the least (29.44 psia at pipe 4's outlet); the lightest, 2/2/2/2 inch, 16,100. The starting
+    ' design costs 1150 x 18 = 20,700 dollars.
+    <Fact>
+    Public Sub SizingForTheLeastMaterialCostFindsTheCheapestTreeDesign()
+        AnalysisSetupTests.OpenCostDatabaseWindow(
+            Sub(frm)
+                Dim Steel As TreeNode = frm.TVW_Materials.Nodes.Cast(Of TreeNode).First(Function(n) n.Text = "Steel - ANSI")
+                For Each Cost As String() In {New String() {"1 inch", "5"}, New String() {"2 inch", "14"}, New String() {"4 inch", "18"}}
+                    AnalysisSetupTests.TypeLengthCost(frm, Steel.Nodes.Cast(Of TreeNode).First(Function(n) n.Text = Cost(0)), Cost(1))
+                Next
+                frm.TXT_Description.Text = "Steel Costs"
+                Dialogs.AnswerFile(TempFile("Steel Costs.cst"))
+                Dialogs.AnswerMessage(DialogResult.Yes)
+                frm.BTN_Save.PerformClick()
+            End Sub, Export:=False)
+        Dialogs.Messages.Clear()
+        Dim Lines As List(Of String) = SizeSteelTree(Sub(o)
+                                                         o.OPT_Obj_Monetary.Checked = True
+                                                         o.CHK_MaterialCost.Checked = True
+                                                     End Sub)
+        Assert.Equal({4.026, 2.067, 2.067, 1.049}, Enumerable.Range(1, 4).Select(Function(p) Math.Round(PipeObj(PipeIndexFromTag(p)).IDFeet(diaChangeEnum.diaSolver) * 12, 3)))
+        Assert.Contains("Total Cost Of Items In Sizing (Initial Design) = 20,700  U.S. Dollars", Lines)
+        Assert.Contains("Total Cost Of Items In Sizing = 15,900  U.S. Dollars", Lines)
     End Sub
 
     ''' <summary>The project's one pipe size range, "Range", of the discrete sizes Sizes (ft).</summary>
