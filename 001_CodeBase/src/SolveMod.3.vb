@@ -141,6 +141,8 @@ Partial Module SolveMod
         INPUTMOD.SetPipeGridToTab(3)
         ' The panels shown again share the window's height, as after a resize.
         Call ArrangeFormOutput()
+        ' A graph panel open on its "Run the model" text shows the results, as the side panel's Graph Control tab's selection does.
+        If UpdateWindows AndAlso FORMMDIControls.tabTop.SelectedTabPage Is FORMMDIControls.tbGraphList AndAlso Not FORMGraphData.tab_Specs.Visible Then FORMGraphData.ReInit(True)
     End Sub
 
     Private Sub FillOutputTable(ByVal Grid As RENVEVIAGrid, ByVal IsPipe As Boolean, Optional ByVal JctType As Integer = 0)

@@ -126,8 +126,8 @@ Public Class TransientTests
 
     ' The pipe's flow graphed against time, then Analysis > Time Simulation again (steady), the
     ' Output window's mass flow column set to lbm/hr and a run at the table's first 20 psia: the
-    ' Solutions tab opens (its parameter list filled one pixel high, the graph panel waiting for
-    ' the side panel's Graph Control tab), and there the pipe's mass flow is HandMassFlow(0) =
+    ' Solutions tab opens (its parameter list filled one pixel high; the run itself leaves the
+    ' "Run the model" text), and there the pipe's mass flow is HandMassFlow(0) =
     ' 4.399E-5 lbm/s, the Output window's 0.1580 lbm/hr.
     <Fact>
     Public Sub SolutionsTabGraphsASteadyRunAfterATransientGraph()
@@ -142,9 +142,6 @@ Public Class TransientTests
         GraphOutputTests.ClickCell(Grid, 0, Col)
         Grid.GetType().GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Grid, {EventArgs.Empty})
         FORMMDI.MNU_AnalysisRun()
-        FORMGraphData.tab_Specs.SelectedTabPage = FORMGraphData.tab_Solutions
-        FORMMDIControls.tabTop.SelectedTabPage = FORMMDIControls.tbScenario
-        FORMMDIControls.tabTop.SelectedTabPage = FORMMDIControls.tbGraphList
         With FORMGraphData
             .tab_Specs.SelectedTabPage = .tab_Solutions
             .chklst_SolutionsComponents.SetItemChecked(0, True)
