@@ -287,7 +287,8 @@ Partial Friend Class CJctValve
     ''' The loss value (in the valve's loss type: Cv, Kv or K) of the first transient table at the
     ''' simulation time, or, with events, of the table of the last event taken (the junction's
     ''' TransEventFlag) from that event's time (none yet: the steady value), or its percent of the
-    ''' steady value.
+    ''' steady value. A Cv or Kv of 0 or a K below 0 closes the valve for the step, as its Special
+    ''' Condition Closed does (SpecialConditionSolver 1, IsJctClosed); a value above opens it.
     ''' </summary>
     Public Sub TransientUpdate()
         Dim Value As Single
@@ -300,6 +301,12 @@ Partial Friend Class CJctValve
         Else
             mvarSolverLossValue = mvarSteadyLossValueSolver * Value / 100
         End If
+        Select Case LossType
+            Case 0, 7
+                JctObj(ParentJctIndex).SpecialConditionSolver = If(mvarSolverLossValue <= 0, 1, 0)
+            Case 1
+                JctObj(ParentJctIndex).SpecialConditionSolver = If(mvarSolverLossValue < 0, 1, 0)
+        End Select
     End Sub
 
 	Public Function SteadyTransientConsistent(ByRef ParentObj As CJctCommon, ByRef ErrorMessage As String) As Boolean

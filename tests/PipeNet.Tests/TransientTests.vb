@@ -837,6 +837,49 @@ Public Class TransientTests
         AssertWrittenFlows({0.273861, 0.27003, 0.266145, 0.262202, 0.258199}, 0.0001)
     End Sub
 
+    ' J1 30 psia (air at 68 deg. F), pipe 1, valve J2 of Cv 20, pipe 2, J3 14.7 psia, pipes of 100
+    ' ft x 1.5 in; the valve's table in percent of its Cv, 100, 0, 0, 100 % at 0, 1, 2, 3 s, steps
+    ' of 0.5 s to 3.5 s, Length March with Mach Number Limits. Hand: Fanno pipes (Colebrook smooth,
+    ' Re about 2.2E5, mu by Sutherland at the local temperature), the valve's K = 891 d^4 / Cv^2 =
+    ' 11.277 (Cv 20) and 45.108 (Cv 10, at 0.5 and 2.5 s) at its inlet stagnation density, J3 the
+    ' outlet's stagnation pressure: 0.260841 and 0.194261 lbm/s. At 1 to 2 s (Cv 0) the valve is
+    ' closed as its Special Condition closes it: no flow, pipe 1 dead-ended at J1's 30 psia. (It
+    ' passed 0.31257 lbm/s, the line with no valve.)
+    <Fact>
+    Public Sub ValveClosedByItsTableStopsTheFlowAndOpensAgain()
+        Dim j As Integer = SolverTests.BuildJunctionModel(JunctionTypeEnum.VALVE, 1)
+        JctObj(JctIndexFromTag(1)).JPresKnown.Pressure = 30
+        For p As Integer = 1 To 2
+            Dialogs.Answer(Of PipeForm)(Sub(f)
+                                            f.TXT_Length.Text = "100"
+                                            f.TXT_InnerDiameter.Text = "1.5"
+                                            Change_ComboBox_ListIndex(f.CMB_InnerDiameterUnits, "inches", False, False, False)
+                                            f.BTN_OK.PerformClick()
+                                        End Sub)
+            FORMWorkspace.WorkspacePipeIndex = p
+            OpenSpecWindow()
+        Next
+        SolverTests.SetInWindow(Of ValveForm)(j, Sub(f)
+                                                     f.OPT_Loss_CvConstant.Checked = True
+                                                     f.TXT_Loss.Text = "20"
+                                                     f.OPT_AbsoluteTransient_Relative.Checked = True
+                                                     FillTable(f.GRD_TransientData_FirstTransient, "0", "100", "1", "0", "2", "0", "3", "100")
+                                                     f.BTN_OK.PerformClick()
+                                                 End Sub)
+        Dialogs.Answer(Of TransientControlForm)(Sub(f)
+                                                    f.TXT_StopTime.Text = "3.5"
+                                                    f.TXT_TimeStep.Text = "0.5"
+                                                    f.BTN_OK.PerformClick()
+                                                End Sub)
+        FORMMDI.MNU_AnalysisTime()
+
+        SolverTests.RunBy(Function(f) f.OPT_SolutionMethod_LengthMachLimits)
+
+        AssertWrittenFlows({0.260841, 0.194261, 0, 0, 0, 0.194261, 0.260841, 0.260841}, 0.0001)
+        Assert.Equal(0, WrittenFlows(1)(4))
+        Assert.InRange(WrittenFlows(1, PipeOutputParameters.OUT_PIPE_PO_OUT)(4), 29.999, 30.001)
+    End Sub
+
     ''' <summary>Steps of TimeStep seconds to 1 s set in the Transient Control window that Menu opens, then Analysis, Run.</summary>
     Friend Shared Sub RunInStepsOf(ByVal TimeStep As String, ByVal Menu As Action)
         Dialogs.Answer(Of TransientControlForm)(Sub(f)
