@@ -258,7 +258,8 @@ Partial Module SolveMod
         S.T0Out = If(C.Iso, C.TIso * Psi, T0)
         S.P0Out = Pst * Psi ^ (C.Gamma / (C.Gamma - 1))
         If C.Real Then S.T0Out = EnthalpyT(S.P0Out, FluidEnthalpy(Pst, S.TOut) + C.Gamma * GasRz(Pst, S.TOut) * S.TOut * M2 / (2 * FT_LBF_PER_BTU), S.T0Out)
-        S.Q = Mdot * (FluidEnthalpy(S.P0Out, S.T0Out) - FluidEnthalpy(P0In, T0In))
+        'the heat into the gas, the rise of its stagnation enthalpy; none where the march takes none (adiabatic), whatever its residue
+        S.Q = If(C.Iso OrElse C.UA <> 0 OrElse C.QConst <> 0, Mdot * (FluidEnthalpy(S.P0Out, S.T0Out) - FluidEnthalpy(P0In, T0In)), 0)
         If WithLayers And PipeMethod <= 5 Then Call PipeHeat(p, Mdot, S.T0Out, S.TOut, S.POut, PipeFf(p, Mdot, S.TOut, S.POut), C, S, 2, True)
         Return True
     End Function

@@ -1304,4 +1304,30 @@ Public Class OutputSummaryTests
         Assert.All(FORMOutput.GRDLST_Summary, Sub(g) Assert.Equal(1, g.Rows))
     End Sub
 
+    ' Methane of the database (Redlich-Kwong, Generalized enthalpy, as System Properties picks them)
+    ' from 1300 psia at 60 deg. F to 950 psia through 6336 ft of 4 in, adiabatic (a new pipe's heat
+    ' transfer model), by the default Length March with Mach Number Limits: the heat into the gas is
+    ' the rise of its stagnation enthalpy, by definition none in an adiabatic pipe: Heat Rate 0 (it
+    ' showed 0.0716 Btu/s, the march's residue of h0 out - h0 in at 25.40 lbm/s).
+    <Fact>
+    Public Sub AdiabaticPipeShowsNoHeatRate()
+        BuildTwoPressureModel(1300, 60, 6336, CSng(4 / 12))
+        JctObj(JctIndexFromTag(2)).JPresKnown.Pressure = 950
+        Dialogs.Answer(Of SystemPropertiesForm_Arrow)(Sub(f)
+                                                          f.OPT_Database_RENVEVIAStandard.Checked = True
+                                                          f.LVW_AvailableFluids.Items.Cast(Of ListViewItem)().Single(Function(i) i.Text = "Methane").Selected = True
+                                                          f.BTN_Add.PerformClick()
+                                                          f.BTN_OK.PerformClick()
+                                                      End Sub)
+        Dialogs.AnswerMessage(DialogResult.Yes) ' air removed
+        Dialogs.AnswerMessage(DialogResult.Yes) ' the junctions take the methane
+        FORMMDI.MNU_AnalysisFluid()
+
+        SolverTests.RunBy(Function(f) f.OPT_SolutionMethod_LengthMachLimits)
+
+        Dim Grid As RENVEVIAGrid = FORMOutput.GRD_PipeOutput
+        Assert.Equal("Adiabatic", Grid.TextMatrix(1, GraphOutputTests.ColumnOf(Grid, "Heat Transfer Model")))
+        Assert.Equal(0.0, CDbl(Grid.TextMatrix(1, GraphOutputTests.ColumnOf(Grid, "Heat Rate"))))
+    End Sub
+
 End Class
