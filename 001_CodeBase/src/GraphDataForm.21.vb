@@ -97,12 +97,13 @@ Partial Friend Class GraphDataForm
             Ax.Title.Visibility = DefaultBoolean.True
         Next
 
-        ' A profile's series are named, and shown or hidden, as its default legend says.
-        If DirtyLegend And mFormUsageType = formusageEnum.formusageGraphProfile Then
+        ' A profile's series, and a graph against time's (a parameter of each ticked object), are
+        ' named as the default legend says; a profile's are also shown or hidden as it says.
+        If DirtyLegend And (mFormUsageType = formusageEnum.formusageGraphProfile Or mFormUsageType = formusageEnum.formusageTransientXTSData) Then
             For i As Integer = 1 To Math.Min(NumSetTitles.GetUpperBound(0), GraphObj.GRA_Data.Series.Count)
                 GraphObj.GRA_Data.Series(i - 1).LegendText = NumSetTitles(i)
                 GraphObj.GRA_Data.Series(i - 1).Tag = NumSetTitles(i)
-                GraphObj.GRA_Data.Series(i - 1).Visible = NumSetTitlesVisible(i)
+                If mFormUsageType = formusageEnum.formusageGraphProfile Then GraphObj.GRA_Data.Series(i - 1).Visible = NumSetTitlesVisible(i)
             Next
         End If
 

@@ -268,6 +268,49 @@ Public Class GraphOutputTests
         Assert.Empty(Dialogs.Messages)
     End Sub
 
+    ' RunBranchModel as a time simulation (0 to 1 s by 0.5 s, its pressures held), then the
+    ' Transient tab with pipes 1 and 2 ticked and Mass Flow Rate picked: each line is named in the
+    ' legend by its pipe and the parameter, as the graph's titles name its columns (it read "Series
+    ' 0", "Series 1"), and carries its own pipe's flow. Hand (isothermal, smooth, mu 1.2185E-5
+    ' lbm/ft-s, f straight from 64/2300 to Colebrook's at Re 4000 in between): the branch at 15.085
+    ' psia, 0.011940 lbm/s in pipe 1 (Re 12,476), 0.0032450 lbm/s in pipe 2 (Re 3,391).
+    <Fact>
+    Public Sub GraphAgainstTimeNamesEachLineByItsPipe()
+        RunBranchModel()
+        XTSEnabled = True
+        Try
+            Dialogs.Answer(Of TransientControlForm)(Sub(f)
+                                                       f.TXT_StopTime.Text = "1"
+                                                       f.TXT_TimeStep.Text = "0.5"
+                                                       f.BTN_OK.PerformClick()
+                                                   End Sub)
+            FORMMDI.MNU_AnalysisTime()
+            FORMMDI.MNU_AnalysisRun()
+            FORMMDI.SetActiveForm(FormGraphTabber)
+            FORMMDIControls.tabTop.SelectedTabPage = FORMMDIControls.tbGraphList
+            With FORMGraphData
+                .tab_Specs.SelectedTabPage = .tab_XTS
+                .chklst_XTSObjects.SetItemChecked(0, True)
+                .chklst_XTSObjects.SetItemChecked(1, True)
+                Dim Tree As DevExpress.XtraTreeList.TreeList = .tvw_XTSParameters.tvw_Params
+                Tree.FocusedNode = Tree.Nodes(0)
+                GetType(DevExpress.XtraTreeList.TreeList).GetMethod("ShowEditorAt", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Tree, {Tree.Nodes(0), .tvw_XTSParameters.clParameter})
+                Dim Editor As ComboBox = CType(Tree.ActiveEditor, ComboBox)
+                Editor.SelectedIndex = Editor.Items.Cast(Of Object).ToList().FindIndex(Function(i) Editor.GetItemText(i) = "Mass Flow Rate")
+                Tree.CloseEditor()
+                .btn_Apply.PerformClick()
+            End With
+        Finally
+            XTSEnabled = False
+            TransOutFile.CloseFile(False)
+        End Try
+        Assert.Empty(Dialogs.Messages)
+        Dim Lines = FORMGraph.GRA_Data.Series.Cast(Of DevExpress.XtraCharts.Series)().ToList()
+        Assert.Equal({"Mass Flow Rate - Pipe 1", "Mass Flow Rate - Pipe 2"}, Lines.Select(Function(s) s.LegendText))
+        Assert.InRange(Lines(0).Points(0).Values(0), 0.01194 * 0.99, 0.01194 * 1.01)
+        Assert.InRange(Lines(1).Points(0).Values(0), 0.003245 * 0.99, 0.003245 * 1.01)
+    End Sub
+
     ' Mass flow along pipes 1 and 2: 0.0119 lbm/s over the first 1000 ft, 0.0031 lbm/s over the next.
     <Fact>
     Public Sub GraphSetMadeSelectedAndAppliedAfterTheStart()
