@@ -780,6 +780,8 @@ Namespace DevExpress.XtraBars.Docking2010.Views.Tabbed
             Next
             If d.Page IsNot Nothing Then
                 If Tabs IsNot Nothing Then Tabs.TabPages.Remove(d.Page)
+                ' Mono selects the page after a removed selected one without showing it.
+                If Tabs IsNot Nothing AndAlso Tabs.SelectedTab IsNot Nothing Then Tabs.SelectedTab.Show()
                 d.Page.Controls.Clear()
                 d.Page.Dispose()
                 d.Page = Nothing

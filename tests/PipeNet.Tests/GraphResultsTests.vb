@@ -616,4 +616,25 @@ Public Class GraphResultsTests
         Assert.Single(Dialogs.Messages) ' System Properties' question: the junctions take the air
     End Sub
 
+    ' Pipe 1's profile (1000 ft, 14.8 to 14.7 psia) graphed, the model saved, File > New, File >
+    ' Open, Analysis > Run and the profile graphed again: its chart is shown on the Graph Results
+    ' page (visible with every parent) with the same 14.8 to 14.7 psia, as the first graph is.
+    <Fact>
+    Public Sub GraphAfterFileOpenIsShownOnItsPage()
+        BuildTwoPressureModel()
+        RunAndShowGraphs()
+        ProfileOf(0)
+        FORMGraphData.btn_Apply.PerformClick()
+        Dim ModelFile As String = TempFile("Reopened.aro")
+        Dialogs.AnswerFile(ModelFile)
+        FORMMDI.MNU_FileSaveAs()
+        FORMMDI.MNU_FileNew()
+        Dialogs.AnswerFile(ModelFile)
+        FORMMDI.MNU_FileOpenProject()
+        RunAndShowGraphs()
+        ProfileOf(0)
+        FORMGraphData.btn_Apply.PerformClick()
+        Assert.Equal({14.8, 14.7}, Points(FORMGraph.GRA_Data.Series(0)).Select(Function(p) Math.Round(p.Values(0), 4)))
+        Assert.True(FORMGraph.GRA_Data.Visible)
+    End Sub
 End Class
