@@ -360,15 +360,15 @@ Partial Module Optimization
     End Enum
 
     ''' <summary>
-    ''' Writes Insert into Original starting at column Position (1-based), over what is there,
-    ''' padding Original with spaces when it is shorter. Used to build column-aligned text.
+    ''' Inserts Insert into Original at column Position (1-based), before what is there,
+    ''' padding Original with spaces when it is shorter. Used to fill tab-separated columns.
     ''' </summary>
     Public Function InsertString(ByVal Original As String, ByVal Insert As String, ByVal Position As Integer) As String
         If Original Is Nothing Then Original = ""
         If Insert Is Nothing Then Insert = ""
         If Position < 1 Then Position = 1
         If Len(Original) < Position - 1 Then Original = Original & Space(Position - 1 - Len(Original))
-        Return Left(Original, Position - 1) & Insert & Mid(Original, Position + Len(Insert))
+        Return Left(Original, Position - 1) & Insert & Mid(Original, Position)
     End Function
 
     ''' <summary>

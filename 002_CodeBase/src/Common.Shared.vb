@@ -106,9 +106,9 @@ Partial Module Common
         '   *
 
         Dim i As Integer
+        Dim Seeded As Boolean
 
-        ' The seed comes from Array(MinIndex) before the flag test, so a flagged first element
-        ' still sets the starting maximum and minimum.
+        ' The seed is the first entry the flag test below keeps (Array(MinIndex) when it keeps none).
         MaxValue = Math.Abs(Array(MinIndex))
         MinValue = Math.Abs(Array(MinIndex))
 
@@ -117,6 +117,7 @@ Partial Module Common
             ' Skips entries at or below the type 3 flag (-9E29), which covers types 1 and 3.
             ' Entries holding the type 0, 2 or 4 flags are not skipped.
             If Array(i) <= GetSpecialOutputFlags(3) Then Continue For
+            If Not Seeded Then MaxValue = Math.Abs(Array(i)) : MinValue = MaxValue : Seeded = True
 
             MaxValue = If(Math.Abs(Array(i)) > MaxValue, Math.Abs(Array(i)), MaxValue)
 

@@ -335,6 +335,28 @@ Public Class JobTests
         Assert.Contains("Total Cost Of Items In Sizing = 19,393  lbm", Lines)
     End Sub
 
+    ' At most 50 ft/s in both pipes and at least 14.6 psia stagnation at pipe 2's outlet ("Far
+    ' End"), sized for the least pipe weight: every design meets them, so 1 and 1 inch. Hand (the
+    ' flow law above, one diameter, Sutherland's air viscosity at 68 deg. F, 1.8133E-5 Pa-s):
+    ' 1.8648E-4 lbm/s; pipe 1's outlet p2^2 = p1^2 - (p1^2 - p3^2) 4200/6600, 14.7109 psia, 0.4128
+    ' ft/s there; pipe 2's outlet 0.4131 ft/s at 14.7 psia (velocity head 1.4E-6 psi). Output >
+    ' Design Requirements shows each pipe's number and each value in its own column.
+    <Fact>
+    Public Sub SizingOutputShowsEachDesignRequirementOfAPipeInItsOwnColumn()
+        SizeSteelLine(Function(o) o.OPT_Obj_PipeWeight, CConstraintManager.pipeconstEnums.CNPIPE_MAX_VEL, 50, "feet/sec",
+                      Sub()
+                          PipeConstraints.ConstraintSet(PipeConstraints.CreateConstraintSet("Far End")).AddConstraintParam(CConstraintManager.pipeconstEnums.CNPIPE_MIN_P_OUTLET_STAG, "", 14.6, "psia")
+                          PipeObj(PipeIndexFromTag(2)).AddConstraint("Limit")
+                          PipeObj(PipeIndexFromTag(2)).AddConstraint("Far End")
+                      End Sub)
+        Dim Req As RENVEVIAGrid = FORMOutput.GRD_PipeConstraints
+        Assert.Equal({"1", "2"}, {Req.TextMatrix(1, 0), Req.TextMatrix(2, 0)})
+        Assert.InRange(CDbl(Req.TextMatrix(1, 1)), 0.4125, 0.4131)
+        Assert.Equal("", Req.TextMatrix(1, 2))
+        Assert.InRange(CDbl(Req.TextMatrix(2, 1)), 0.4128, 0.4134)
+        Assert.Equal("14.70", Req.TextMatrix(2, 2))
+    End Sub
+
     ''' <summary>
     ''' Air from J1 (30 psia, 70 deg. F) by pipe 1 (400 ft) to the branch J2, on by pipe 2 (250 ft)
     ''' to J3, which takes 0.05 lbm/s out, and by pipe 3 (300 ft), the branch J4 and pipe 4 (200 ft)
