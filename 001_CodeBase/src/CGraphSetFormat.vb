@@ -131,7 +131,7 @@ Friend Class CGraphSetFormat
         End Function
     End Class
 
-    ''' <summary>Series look: legend text, colour, line width and dash style.</summary>
+    ''' <summary>Series look: legend text, colour (0 when automatic: the chart's palette), line width and dash style.</summary>
     Private Class SeriesFormat
         Public LegendText As String = ""
         Public ColorArgb As Integer
@@ -328,7 +328,7 @@ Friend Class CGraphSetFormat
             Dim sf As SeriesFormat = SeriesFormats(i)
             If TypeOf s.View Is DevExpress.XtraCharts.SwiftPlotSeriesView Then
                 With CType(s.View, DevExpress.XtraCharts.SwiftPlotSeriesView)
-                    .Color = Color.FromArgb(sf.ColorArgb)
+                    .Color = If(sf.ColorArgb = 0, Color.Empty, Color.FromArgb(sf.ColorArgb))
                     .LineStyle.Thickness = sf.Thickness
                     .LineStyle.DashStyle = CType(sf.DashStyle, DevExpress.XtraCharts.DashStyle)
                 End With

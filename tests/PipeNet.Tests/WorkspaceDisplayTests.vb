@@ -1,5 +1,6 @@
 ' Workspace display: the layer options, annotations and Arrange, Orthogonal, from the main window's
-' commands behind the licence check, checked on the drawn workspace (the view's own picture).
+' commands behind the licence check, checked on the drawn workspace (the view's own picture), and
+' a graph loaded from the graph list, checked on the chart's own picture.
 Public Class WorkspaceDisplayTests
     Implements IDisposable
 
@@ -266,6 +267,34 @@ Public Class WorkspaceDisplayTests
         Map.OPT_ColorBoth.PerformClick()
         Assert.Equal(Drawing.Color.Blue.ToArgb(), Drawn(P1).ToArgb())
         Assert.Equal(240.0F, DrawnText(PipeObj(1).GoPipe.AFTLabel).GetHue())
+    End Sub
+
+    ' Graph Results, Profile of pipe 1 (14.8 psia at 0 ft, 14.7 psia at 1000 ft), Generate, added to
+    ' the graph list as P1 and loaded from it: the line is drawn in the chart's own first palette
+    ' colour, as when generated, and passes 14.75 psia at 500 ft (the mean of its ends). Its colour,
+    ' left automatic, came back transparent and the line was not drawn.
+    <Fact>
+    Public Sub GraphLoadedFromTheGraphListDrawsItsLine()
+        BuildTwoPressureModel()
+        FORMMDI.MNU_AnalysisRun()
+        FORMMDI.SetActiveForm(FormGraphTabber)
+        FORMMDIControls.tabTop.SelectedTabPage = FORMMDIControls.tbGraphList
+        FORMGraphData.tab_Specs.SelectedTabPage = FORMGraphData.tab_Profile
+        FORMGraphData.chklst_ProfilePipes.SetItemChecked(0, True)
+        FORMGraphData.btn_Apply.PerformClick()
+        Dialogs.Answer(Of NameForm)(Sub(f)
+                                        f.TXT_Name.Text = "P1"
+                                        f.DialogResult = DialogResult.OK
+                                    End Sub)
+        FORMMenus.tb_gr_Create.PerformClick()
+        FORMMDI.GraphList.lst_Current.SelectedNode = FORMMDI.GraphList.lst_Current.Nodes(0).Nodes(0)
+        FORMMenus.tb_gr_Load.PerformClick()
+        Dim Chart As DevExpress.XtraCharts.ChartControl = FORMGraph.GRA_Data
+        Using Picture As New Drawing.Bitmap(Chart.Width, Chart.Height)
+            Chart.DrawToBitmap(Picture, New Drawing.Rectangle(0, 0, Chart.Width, Chart.Height))
+            Dim Middle As Drawing.Point = CType(Chart.Diagram, DevExpress.XtraCharts.XYDiagram2D).DiagramToPoint(500, 14.75).Point
+            Assert.Contains(Chart.GetPaletteEntries(1)(0).Color.ToArgb(), From y In Enumerable.Range(Middle.Y - 1, 3) Select Picture.GetPixel(Middle.X, y).ToArgb())
+        End Using
     End Sub
 
     ' The two-pressure model with a second pipe P2 from J1, 2000 ft long, to J3 at 14.7 psia, run
