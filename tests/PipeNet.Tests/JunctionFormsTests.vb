@@ -743,4 +743,39 @@ Public Class JunctionFormsTests
         Assert.Equal("Rise", JctObj(J).JPump.ConstraintName(1))
     End Sub
 
+    ' Compressor J2 (SolverTests.BuildJunctionModel: 20 psia, 50 ft x 0.1 ft, J2, 50 ft x 0.1 ft,
+    ' 14.7 psia) set in its window to a fixed flow with the flow box left empty is undefined:
+    ' Analysis > Run shows the checklist and runs nothing. With 0.15 lbm/sec typed it runs. Hand
+    ' (the isothermal law of SolverTests, Colebrook smooth): pipe 1 drops 20 to 16.3558 psia at the
+    ' inlet (Re 156740, f 0.01641); pipe 2 carries the gas from the outlet at T1 r^(0.4/1.4) =
+    ' 549.78 R (mu by Sutherland 1.2576E-5, Re 151870, f 0.01652) from 18.8824 psia.
+    <Fact>
+    Public Sub CompressorFixedFlowLeftEmptyIsUndefined()
+        Dim j As Integer = SolverTests.BuildJunctionModel(JunctionTypeEnum.PUMP, 1)
+        SolverTests.SetInWindow(Of PumpForm)(j, Sub(f)
+                                                    f.OPT_Type_MassFlowFixed.Checked = True
+                                                    f.BTN_OK.PerformClick()
+                                                End Sub)
+        Dim Shown As Boolean
+        Dialogs.Answer(Of CheckListForm)(Sub(f)
+                                             Shown = True
+                                             f.BTN_Close.PerformClick()
+                                         End Sub)
+        FORMMDI.MNU_AnalysisRun()
+        Assert.True(Shown)
+        Assert.False(FORMMDI(ChecklistEnum.checkListDefinePipesJcts))
+        Assert.False(SolverConverged)
+        SolverTests.SetInWindow(Of PumpForm)(j, Sub(f)
+                                                    f.TXT_AssignedFlowPressure.Text = "0.15"
+                                                    Change_ComboBox_ListIndex(f.CMB_FlowPressureUnits, "lbm/sec", False, False, False)
+                                                    f.BTN_OK.PerformClick()
+                                                End Sub)
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(PipeResults(2).Mdot, 0.15 * 0.999, 0.15 * 1.001)
+        Assert.InRange(JctResults(j).PStagIn, 16.3558 - 0.002, 16.3558 + 0.002)
+        Assert.InRange(JctResults(j).PStagOut, 18.8824 - 0.002, 18.8824 + 0.002)
+    End Sub
+
 End Class
