@@ -1697,8 +1697,10 @@ Module SolveMod
     ''' sustaining valve (1) passes CV_CONDUCTANCE * (Pa - set point), which holds its inlet, a
     ''' constant pressure drop valve (3) CV_CONDUCTANCE * (Pa - Pb - set drop), and a
     ''' flow control valve (2) its set flow (ControlType 1 mass, 0 volumetric at the inlet
-    ''' density), at most MOpen. A static set point (Stagnation not 0) is held as the stagnation
-    ''' pressure of the connected pipe's end at that pipe's last flow. A valve that has failed on
+    ''' density), at most MOpen. A PRV's static set point (Stagnation not 0) is held as the
+    ''' stagnation pressure of the connected pipe's end at that pipe's last flow; a PSV's is held
+    ''' by the flow whose static pressure at its inlet (Pa, in the inlet pipe) is on its steep
+    ''' line about the set point. A valve that has failed on
     ''' its inlet (1) or outlet (2) side takes that side's failure action (FailureActionInletSolver,
     ''' FailureActionOutletSolver: 0 open fully, else closed), or by default closes when its
     ''' controlled side (PRV outlet, PSV and PDCV inlet) is beyond the set point and opens fully when the
@@ -1709,7 +1711,7 @@ Module SolveMod
     Private Function ControlValveFlow(ByVal e As Integer, ByVal Pa As Double, ByVal Pb As Double, ByVal MOpen As Double) As Double
         Dim j As Integer = ElemObj(e)
         Dim n, k, p, Side As Integer
-        Dim PSet, MSet, PStatic, TStatic, Rho, V, Mach, Sonic As Double
+        Dim PSet, MSet, PStatic, TStatic, Rho, V, Mach, Sonic, A As Double
 
         With JctObj(j).JControlValve
             If .ValveType = 2 Then
@@ -1725,11 +1727,21 @@ Module SolveMod
                 If .Stagnation <> 0 And .ValveType <> 3 Then
                     For k = 1 To 2
                         p = JctObj(j).PipeIndex(k)
-                        If PipeEndNode(p, j) = n And PipeElem(p) > 0 Then Call StaticState(ElemMdot(PipeElem(p)), PipeObj(p).Area(diaChangeEnum.diaSolverReduced), NodeP(n), NodeT(n), PStatic, TStatic, Rho, V, Mach, Sonic)
+                        If PipeEndNode(p, j) = n And PipeElem(p) > 0 Then
+                            A = PipeObj(p).Area(diaChangeEnum.diaSolverReduced)
+                            If .ValveType = 0 Then Call StaticState(ElemMdot(PipeElem(p)), A, NodeP(n), NodeT(n), PStatic, TStatic, Rho, V, Mach, Sonic)
+                        End If
                     Next k
                     If PStatic > 0 Then PSet = PSet * NodeP(n) / PStatic
                 End If
                 If .ValveType = 0 Then MSet = CV_CONDUCTANCE * (PSet - Pb) Else MSet = CV_CONDUCTANCE * (Pa - PSet)
+                'a PSV holding its inlet's static pressure: the flow at which that (at Pa, in the inlet pipe) is on the steep line
+                If .Stagnation <> 0 And .ValveType = 1 And A > 0 And MSet > 0 Then
+                    MSet = FlowAtDrop(Function(M)
+                                          Call StaticState(M, A, Pa, NodeT(n), PStatic, TStatic, Rho, V, Mach, Sonic)
+                                          Return Pa - PStatic + M / CV_CONDUCTANCE
+                                      End Function, Pa - PSet)
+                End If
                 'a constant pressure drop valve holds Pa - Pb at its set drop
                 If .ValveType = 3 Then MSet = CV_CONDUCTANCE * (Pa - Pb - .PressureControlSolver)
             End If

@@ -600,6 +600,71 @@ Public Class SolverTests
         Assert.InRange(JctResults(j).PStagIn - JctResults(j).PStagOut, 1.999, 2.001)
     End Sub
 
+    ' A pressure sustaining valve (K 1) set in its window to 20 psia, static (the window's
+    ' default), between two 60 ft pipes of 1 in. from 22 psia to 14.7 psia. Hand: Fanno flow in
+    ' pipe 1 (Colebrook, smooth, Sutherland mu) from 22 psia, 527.67 R to 20 psia static at its
+    ' outlet: 0.063364 lbm/s (f 0.01888, M2 0.1007, P0 20.142 psia), by the default Length March
+    ' with Mach Number Limits and by the Length March. Its set point table, 20 psia at 0 s to 26 at
+    ' 2 s, in steps of 0.5 s: 21.5 psia passes 0.029958 lbm/s, and from 23 psia, above J1, it closes.
+    <Fact>
+    Public Sub PressureSustainingValveHoldsItsStaticSetPoint()
+        Dim j As Integer = BuildJunctionModel(JunctionTypeEnum.CONTROL_VALVE, 1)
+        JctObj(JctIndexFromTag(1)).JPresKnown.Pressure = 22
+        For p As Integer = 1 To 2
+            PipeObj(p).ClearAllLengthSegments() : PipeObj(p).AddLengthSegment(60) : PipeObj(p).IDUnits = "inches" : PipeObj(p).ID = 1 : PipeObj(p).IsPipeDefined(True)
+        Next p
+        XTSEnabled = True
+        Try
+            SetInWindow(Of ControlValveForm)(j, Sub(f)
+                                                    f.OPT_ValveType_PSV.Checked = True
+                                                    f.TXT_Control.Text = "20"
+                                                    Change_ComboBox_ListIndex(f.CMB_ControlUnits, "psia", False, False, False)
+                                                    f.OPT_Loss_K.Checked = True
+                                                    f.TXT_Loss.Text = "1"
+                                                    f.GRD_ControlTransientData_FirstTransient.TextMatrix(1, 1) = "0"
+                                                    f.GRD_ControlTransientData_FirstTransient.TextMatrix(1, 2) = "20"
+                                                    f.GRD_ControlTransientData_FirstTransient.TextMatrix(2, 1) = "2"
+                                                    f.GRD_ControlTransientData_FirstTransient.TextMatrix(2, 2) = "26"
+                                                    f.BTN_OK.PerformClick()
+                                                End Sub)
+            Assert.NotEqual(0, JctObj(j).JControlValve.Stagnation)
+
+            RunBy(Function(f) f.OPT_SolutionMethod_LengthMachLimits)
+            Assert.InRange(PipeResults(1).Mdot, 0.063364 * 0.999, 0.063364 * 1.001)
+            Assert.InRange(PipeResults(1).PStatic2, 19.999, 20.001)
+            SetSolutionControl(Sub(f)
+                                   f.OPT_SolutionMethod_LengthMarch.Checked = True
+                                   f.BTN_OK.PerformClick()
+                               End Sub, True)
+            FORMMDI.MNU_AnalysisRun()
+            Assert.True(SolverConverged, SolverMessage)
+            Assert.InRange(PipeResults(1).Mdot, 0.063364 * 0.999, 0.063364 * 1.001)
+
+            Dialogs.Answer(Of TransientControlForm)(Sub(f)
+                                                        f.TXT_StartTime.Text = "0"
+                                                        f.TXT_StopTime.Text = "2"
+                                                        f.TXT_TimeStep.Text = "0.5"
+                                                        f.TXT_Frequency.Text = "1"
+                                                        f.BTN_OK.PerformClick()
+                                                    End Sub)
+            FORMMDI.MNU_AnalysisTime()
+            FORMMDI.MNU_AnalysisRun()
+            Dim NumPoints As Integer
+            Dim Flows(), Times() As Single
+            TransOutFile.OpenFile(False, -1, False)
+            TransOutFile.GetRangeValues(TransObjTypeEnum.TransObjTypePipe, 1, PipeOutputParameters.OUT_PIPE_MDOT, NumPoints, Flows, 0, 2, -1, -1, "None", True, False, Times)
+            Assert.Equal(5, NumPoints)
+            Dim Hand() As Double = {0, 0.063364, 0.029958, 0, 0, 0}
+            For i As Integer = 1 To 5
+                Assert.InRange(Flows(i), Hand(i) * 0.999 - 0.0000000001, Hand(i) * 1.001 + 0.0000000001)
+            Next i
+        Finally
+            XTSEnabled = False
+            TransOutFile.CloseFile(False)
+        End Try
+        Assert.Empty(Dialogs.Messages)
+    End Sub
+
     ' The Model Data window's Assigned Pressure page lists each such junction's pressure and
     ' temperature beside its elevation and initial pressure.
     <Fact>
