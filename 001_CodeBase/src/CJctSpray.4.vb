@@ -488,6 +488,50 @@ Partial Friend Class CJctSpray
 
     End Sub
 
+    ''' <summary>
+    ''' Iterator over the property-definition lines. PrevLineNumber -2 resets the list; another
+    ''' negative value counts the lines matching ReturnStatus (2 matches all) into PrevLineNumber;
+    ''' 0 or more returns the next matching line after that index, or sets PrevLineNumber to 0
+    ''' when none is left.
+    ''' </summary>
+    Public Sub GetPropertyDefinedString(ByRef PrevLineNumber As Integer, ByRef ReturnStatus As Integer, ByRef DefinitionOnly As Boolean, ByRef DefinedString As String)
+        Dim TmpNumDef As Integer
+        Dim NumDefPrev As Integer
+
+        If PrevLineNumber = -2 Then
+            mvarNumPropDefs = 0
+            ReDim mvarPropDefString(10)
+            ReDim mvarPropDefStatus(10)
+            Exit Sub
+        End If
+
+        NumDefPrev = 0
+        For TmpNumDef = IIf(PrevLineNumber < 0, 1, PrevLineNumber + 1) To mvarNumPropDefs
+            If (mvarPropDefStatus(TmpNumDef) = ReturnStatus) Or (ReturnStatus = 2) Then
+                If PrevLineNumber < 0 Then
+                    NumDefPrev = NumDefPrev + 1
+                Else
+                    If DefinitionOnly Then
+                        DefinedString = mvarPropDefString(TmpNumDef)
+                    ElseIf mvarPropDefStatus(TmpNumDef) = 0 Then
+                        DefinedString = mvarPropDefString(TmpNumDef) & " = Undefined"
+                    Else
+                        DefinedString = mvarPropDefString(TmpNumDef) & " = Defined"
+                    End If
+                    PrevLineNumber = TmpNumDef
+                    Exit Sub
+                End If
+            End If
+        Next TmpNumDef
+
+        If PrevLineNumber < 0 Then
+            PrevLineNumber = NumDefPrev
+        Else
+            PrevLineNumber = 0
+        End If
+        DefinedString = ""
+    End Sub
+
     '************************************************************************
     ' DESCRIPTION:   Check if all the junction element input is complete
     '                and consistent
@@ -530,7 +574,7 @@ Partial Friend Class CJctSpray
             NumJctTypePipes = Parent.NumberOfPipes
         End If
 
-        ' mvarNumPropDefs is only ever raised here, never reset. Each entry pairs a name with a
+        ' The list, reset by GetPropertyDefinedString, starts here. Each entry pairs a name with a
         ' status, where 1 means the input is present and 0 means it is missing.
         mvarNumPropDefs = mvarNumPropDefs + 1
         mvarPropDefString(mvarNumPropDefs) = "Pipe Connections"

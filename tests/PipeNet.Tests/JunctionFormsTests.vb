@@ -778,4 +778,43 @@ Public Class JunctionFormsTests
         Assert.InRange(JctResults(j).PStagOut, 18.8824 - 0.002, 18.8824 + 0.002)
     End Sub
 
+    ' Spray J2 (SolverTests.SprayDischargesToItsExitPressure: Cd 0.6 of 0.00392699 ft2 at the end of
+    ' 50 ft x 0.1 ft from 20 psia), exit temperature 68 deg. F, its exit pressure box left empty, is
+    ' undefined: Analysis > Run shows the checklist and runs nothing. With 14.7 psia typed it runs.
+    ' Hand (isothermal pipe, Colebrook smooth, Re 116920, f 0.01742; nozzle law to 14.7 psia):
+    ' 0.111891 lbm/s, spray inlet 17.9889 psia.
+    <Fact>
+    Public Sub SprayExitPressureLeftEmptyIsUndefined()
+        Dim j As Integer = SolverTests.BuildJunctionModel(JunctionTypeEnum.SPRAY, 0)
+        SolverTests.SetInWindow(Of SprayForm)(j, Sub(f)
+                                                     f.OPT_Geometry_SprayNozzle.Checked = True
+                                                     f.OPT_Loss_CdSpray.Checked = True
+                                                     f.TXT_Loss.Text = "0.6"
+                                                     f.TXT_FlowArea.Text = "0.00392699"
+                                                     f.CMB_FlowAreaUnits.Text = "feet2"
+                                                     f.TXT_BackTemperature.Text = "68"
+                                                     f.CMB_BackTemperatureUnits.Text = "deg. F"
+                                                     f.BTN_OK.PerformClick()
+                                                 End Sub)
+        Dim Shown As Boolean
+        Dialogs.Answer(Of CheckListForm)(Sub(f)
+                                             Shown = True
+                                             f.BTN_Close.PerformClick()
+                                         End Sub)
+        FORMMDI.MNU_AnalysisRun()
+        Assert.True(Shown)
+        Assert.False(FORMMDI(ChecklistEnum.checkListDefinePipesJcts))
+        Assert.False(SolverConverged)
+        SolverTests.SetInWindow(Of SprayForm)(j, Sub(f)
+                                                     f.TXT_BackPressure.Text = "14.7"
+                                                     f.CMB_BackPressureUnits.Text = "psia"
+                                                     f.BTN_OK.PerformClick()
+                                                 End Sub)
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(PipeResults(1).Mdot, 0.111891 * 0.999, 0.111891 * 1.001)
+        Assert.InRange(JctResults(j).PStagIn, 17.9889 - 0.002, 17.9889 + 0.002)
+    End Sub
+
 End Class

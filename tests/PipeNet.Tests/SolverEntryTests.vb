@@ -557,6 +557,8 @@ Public Class SolverEntryTests
                                                      f.CMB_FlowAreaUnits.Text = "inches2"
                                                      f.TXT_BackPressure.Text = "14.7"
                                                      f.CMB_BackPressureUnits.Text = "psia"
+                                                     f.TXT_BackTemperature.Text = "68"
+                                                     f.CMB_BackTemperatureUnits.Text = "deg. F"
                                                      f.BTN_OK.PerformClick()
                                                  End Sub)
 

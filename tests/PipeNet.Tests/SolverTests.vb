@@ -371,6 +371,8 @@ Public Class SolverTests
                                          f.CMB_FlowAreaUnits.Text = "feet2"
                                          f.TXT_BackPressure.Text = "14.7"
                                          f.CMB_BackPressureUnits.Text = "psia"
+                                         f.TXT_BackTemperature.Text = "68"
+                                         f.CMB_BackTemperatureUnits.Text = "deg. F"
                                          f.BTN_OK.PerformClick()
                                      End Sub)
 

@@ -298,6 +298,8 @@ Public Class TransientTests
                                          f.CMB_FlowAreaUnits.Text = "feet2"
                                          f.TXT_BackPressure.Text = "14.7"
                                          f.CMB_BackPressureUnits.Text = "psia"
+                                         f.TXT_BackTemperature.Text = "68"
+                                         f.CMB_BackTemperatureUnits.Text = "deg. F"
                                          f.BTN_OK.PerformClick()
                                      End Sub)
         FORMWorkspace.WorkspaceJctIndex = JctIndexFromTag(3)
@@ -544,6 +546,8 @@ Public Class TransientTests
                                          f.CMB_FlowAreaUnits.Text = "feet2"
                                          f.TXT_BackPressure.Text = "14.7"
                                          f.CMB_BackPressureUnits.Text = "psia"
+                                         f.TXT_BackTemperature.Text = "68"
+                                         f.CMB_BackTemperatureUnits.Text = "deg. F"
                                          FillTable(f.GRD_TransientData_FirstTransient, "0", "100", "1", "50", "2", "75")
                                          f.BTN_OK.PerformClick()
                                      End Sub)
