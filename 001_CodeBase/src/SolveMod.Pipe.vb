@@ -36,7 +36,7 @@ Partial Module SolveMod
     ''' <summary>What one step of a march holds constant.</summary>
     Private Structure MarchStepInfo
         Dim Gamma As Double 'ratio of specific heats
-        Dim Rz As Double 'Z R of the gas, ft-lbf/lbm-R
+        Dim Rz As Double 'Z R of the gas, ft-lbf/lbm-R (a real gas's: of the last point MarchP found)
         Dim Iso As Boolean 'isothermal flow: the static temperature stays TIso
         Dim TIso As Double
         Dim Pipe As Integer 'the pipe, whose friction factor PipeFf gives at each point
@@ -52,16 +52,18 @@ Partial Module SolveMod
         Dim TAmb As Double 'deg. R
         Dim MCp As Double 'mdot cp, Btu/sec-R
         Dim Real As Boolean 'a real gas (RealGas), of the Z R (GasRz) and enthalpy (FluidEnthalpy) of each point's state
+        Dim Start() As Double 'the last step's start (X, M2, T0) and its slopes (N0, NT, Den), which the steps from it share (MarchStep)
     End Structure
 
     ''' <summary>
     ''' Flow (lbm/sec, not negative) through pipe p from its end at the stagnation state P0Up
     ''' (psia), T0Up (deg. R) to its other end at PDown (psia), Reverse when that is against the
     ''' pipe's direction: the flow at which its solution (PipeState) reaches PDown, by regula falsi
-    ''' (Illinois) and bisection from Guess; or, when the largest flow the pipe passes still
-    ''' reaches PDown with pressure to spare, that flow (Choked), unless the pipe spares as much at
-    ''' half that flow as at a quarter: it loses no pressure with flow and passes CV_CONDUCTANCE
-    ''' times its spare when that is less.
+    ''' (Illinois) and bisection from Guess (the regula falsi's bracket to 1E-7 of the flow, above
+    ''' the noise of a steam pipe's outlet pressure, the bisection's to 1E-12); or, when the
+    ''' largest flow the pipe passes still reaches PDown with pressure to spare, that flow
+    ''' (Choked), unless the pipe spares as much at half that flow as at a quarter: it loses no
+    ''' pressure with flow and passes CV_CONDUCTANCE times its spare when that is less.
     ''' </summary>
     Private Function PipeFlow(ByVal p As Integer, ByVal P0Up As Double, ByVal T0Up As Double, ByVal PDown As Double, ByVal Reverse As Boolean, ByVal Guess As Double, ByRef Choked As Boolean) As Double
         Dim S As PipeStateInfo
@@ -89,7 +91,7 @@ Partial Module SolveMod
             Else
                 MHi = M : HiPasses = False
             End If
-            If MHi > 0 AndAlso MHi - MLo <= 0.000000000001 * MHi Then Exit For
+            If MHi > 0 AndAlso MHi - MLo <= If(HiPasses, 0.0000001, 0.000000000001) * MHi Then Exit For
             If MHi = 0 Then
                 M = M * (1 + Stp) : Stp = 4 * Stp
             ElseIf MLo = 0 Then
@@ -131,7 +133,8 @@ Partial Module SolveMod
     Private Function PipeState(ByVal p As Integer, ByVal Mdot As Double, ByVal P0In As Double, ByVal T0In As Double, ByVal Reverse As Boolean, ByRef S As PipeStateInfo, Optional ByVal WithLayers As Boolean = False) As Boolean
         Dim C As MarchStepInfo
         Dim D, A, L, K, X, XLim, SegLen, MSize, M2, M2Lim, M2To, T0, Pst, H, N0, NT, Den, Psi, F1, Lo, Hi As Double
-        Dim X1, M21, T01, XA, M2A, T0A, HSub As Double
+        Dim X1, M21, T01, XA, M2A, T0A, XH, M2H, T0H, HSub As Double
+        Dim Ok, OkHalf As Boolean
 
         S = New PipeStateInfo
         With PipeObj(p)
@@ -194,7 +197,7 @@ Partial Module SolveMod
             Do While X < L * (1 - 0.000000000001)
                 If PipeMethod = 4 Then XLim = X
                 If X >= XLim * (1 - 0.000000000001) Then XLim = Math.Min(XLim + SegLen, L)
-                If X > 0 Then
+                If X > 0 AndAlso PipeObj(p).HeatTransferModel <> 0 Then
                     Pst = MarchP(C, M2, T0)
                     H = If(C.Iso, C.TIso, T0 / (1 + (C.Gamma - 1) / 2 * M2))
                     Call PipeHeat(p, Mdot, T0, H, Pst, PipeFf(p, Mdot, H, Pst), C, S, 0, False)
@@ -223,25 +226,32 @@ Partial Module SolveMod
                 If PipeMethod = 3 OrElse (Hi = 0 AndAlso N0 <= 0) Then
                     'the Length March's steps in a segment, and the other marches' length step that fails
                     'where the Mach number falls (too long for a strong heat transfer, not the sonic
-                    'point): each halved until it agrees with two of half its length (to 1E-8 in M^2 and of T0),
+                    'point): each halved until it agrees with two of half its length (to 1E-7 in M^2 and 1E-6 of T0,
+                    'above the noise of the steam tables' single-precision values),
                     'which it takes; a step past 1E-9 of the pipe that reaches no agreement meets the
                     'sonic point before the pipe's end: it chokes
                     H = Math.Min(H, HSub)
+                    XA = X1 : M2A = M21 : T0A = T01
+                    Ok = MarchStep(C, False, H, XA, M2A, T0A)
                     Do
-                        X = X1 : M2 = M21 : T0 = T01 : XA = X1 : M2A = M21 : T0A = T01
-                        If MarchStep(C, False, H, XA, M2A, T0A) AndAlso MarchStep(C, False, H / 2, X, M2, T0) AndAlso MarchStep(C, False, H / 2, X, M2, T0) AndAlso Math.Abs(M2 - M2A) <= 0.00000001 AndAlso Math.Abs(T0 - T0A) <= 0.00000001 * T0 Then Exit Do
+                        X = X1 : M2 = M21 : T0 = T01
+                        OkHalf = MarchStep(C, False, H / 2, X, M2, T0)
+                        XH = X : M2H = M2 : T0H = T0
+                        If Ok AndAlso OkHalf AndAlso MarchStep(C, False, H / 2, X, M2, T0) AndAlso Math.Abs(M2 - M2A) <= 0.0000001 AndAlso Math.Abs(T0 - T0A) <= 0.000001 * T0 Then Exit Do
                         If H < 0.000000001 * L Then Return False
-                        H = H / 2
+                        'the half step is the next try's whole step
+                        H = H / 2 : Ok = OkHalf : XA = XH : M2A = M2H : T0A = T0H
                     Loop
                     HSub = 2 * H
                     Continue Do
                 End If
-                'near the sonic point: the step in M^2 that ends at the length limit
+                'near the sonic point: the step in M^2 that ends at the length limit (to 1E-9 of it)
                 If Hi = 0 Then Hi = M2Lim - M21
                 Lo = 0
                 For i As Integer = 1 To 60
                     X = X1 : M2 = M21 : T0 = T01
                     If MarchStep(C, True, (Lo + Hi) / 2, X, M2, T0) AndAlso X <= XLim Then Lo = (Lo + Hi) / 2 Else Hi = (Lo + Hi) / 2
+                    If Hi - Lo <= 0.000000001 * Hi Then Exit For
                 Next i
                 X = X1 : M2 = M21 : T0 = T01
                 If Not MarchStep(C, True, Lo, X, M2, T0) Then Return False
@@ -418,21 +428,27 @@ Partial Module SolveMod
 
     ''' <summary>
     ''' Static pressure (psia) of the flow G = mdot / A at M^2 = M2 and the stagnation
-    ''' temperature T0 (deg. R): G sqrt(Z R T / (k gc)) / M, T = T0 / psi (in isothermal flow TIso).
+    ''' temperature T0 (deg. R): G sqrt(Z R T / (k gc)) / M, T = T0 / psi (in isothermal flow TIso);
+    ''' a real gas's Z R of that point by substitution from the last point's (C.Rz), to 1E-7 of P.
     ''' </summary>
     Private Function MarchP(ByRef C As MarchStepInfo, ByVal M2 As Double, ByVal T0 As Double) As Double
         Dim T As Double = If(C.Iso, C.TIso, T0 / (1 + (C.Gamma - 1) / 2 * M2))
         Dim P As Double = C.G * Math.Sqrt(C.Rz * T / (C.Gamma * GC * M2)) / 144
         For i As Integer = 1 To If(C.Real, 8, 0)
-            P = C.G * Math.Sqrt(GasRz(P, T) * T / (C.Gamma * GC * M2)) / 144
+            Dim PLast As Double = P
+            C.Rz = GasRz(P, T)
+            P = C.G * Math.Sqrt(C.Rz * T / (C.Gamma * GC * M2)) / 144
+            If Math.Abs(P - PLast) <= 0.0000001 * P Then Return PLast
         Next i
         Return P
     End Function
 
-    ''' <summary>The temperature (deg. R) at which the working fluid's enthalpy at P (psia) is H (Btu/lbm), by iteration from T.</summary>
+    ''' <summary>The temperature (deg. R) at which the working fluid's enthalpy at P (psia) is H (Btu/lbm), by iteration from T to 1E-6 of it.</summary>
     Private Function EnthalpyT(ByVal P As Double, ByVal H As Double, ByVal T As Double) As Double
         For i As Integer = 1 To 30
-            T += (H - FluidEnthalpy(P, T)) / GasCp()
+            Dim DT As Double = (H - FluidEnthalpy(P, T)) / GasCp()
+            T += DT
+            If Math.Abs(DT) <= 0.000001 * T Then Exit For
         Next i
         Return T
     End Function
@@ -452,7 +468,12 @@ Partial Module SolveMod
                 Y(i) = Y0(i) + If(Stage = 1, 0, If(Stage = 4, H, H / 2)) * Sl(i)
             Next i
             Try
-                Call MarchSlopes(C, Y(0), Y(1), Y(2), N0, NT, Den)
+                If Stage > 1 OrElse C.Start Is Nothing OrElse Y(0) <> C.Start(0) OrElse Y(1) <> C.Start(1) OrElse Y(2) <> C.Start(2) Then
+                    Call MarchSlopes(C, Y(0), Y(1), Y(2), N0, NT, Den)
+                    If Stage = 1 Then C.Start = {Y(0), Y(1), Y(2), N0, NT, Den}
+                Else
+                    N0 = C.Start(3) : NT = C.Start(4) : Den = C.Start(5)
+                End If
             Catch ex As ApplicationException When C.Real
                 'a stage past the real gas's properties (as the steam tables') fails the step
                 Return False

@@ -739,11 +739,12 @@ Module SolveMod
 
     ''' <summary>
     ''' Whether the working fluid at P (psia), T (deg. R) is a real gas to the pipe marches: its Z,
-    ''' or its enthalpy less cp T over cp T, changes by more than 0.1 % from P to P/2 (else the
-    ''' perfect gas, whose march chokes at its sonic point, Mach 1).
+    ''' or its enthalpy less cp T over cp T, changes by more than 0.5 % from P to P/2, the step of
+    ''' the march's differences (else the perfect gas, whose march chokes at its sonic point, Mach 1;
+    ''' as database air near 40 psia, 0.1 %, which the real gas's march changes by 0.01 % of its flow).
     ''' </summary>
     Private Function RealGas(ByVal P As Double, ByVal T As Double) As Boolean
-        Return Math.Abs(GasRz(P / 2, T) / GasRz(P, T) - 1) > 0.001 Or Math.Abs(FluidEnthalpy(P / 2, T) - FluidEnthalpy(P, T)) > 0.001 * GasCp() * T
+        Return Math.Abs(GasRz(P / 2, T) / GasRz(P, T) - 1) > 0.005 Or Math.Abs(FluidEnthalpy(P / 2, T) - FluidEnthalpy(P, T)) > 0.005 * GasCp() * T
     End Function
 
     ''' <summary>Density of the working fluid (lbm/ft3) at P (psia) and T (deg. R).</summary>
