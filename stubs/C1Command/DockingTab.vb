@@ -202,8 +202,9 @@ Namespace C1.Win.C1Command
                 Else
                     MyBase.TabPages.Remove(page)
                     ' Mono keeps the index of a selected page taken out, and the page that comes to
-                    ' hold it stays hidden; the selected page shows, as when it is selected.
-                    If MyBase.SelectedTab IsNot Nothing Then CType(MyBase.SelectedTab, Control).Visible = True
+                    ' hold it stays hidden; the selected page shows, as when it is selected. Before the
+                    ' handle is made Mono shows only the page then selected, so none is shown here.
+                    If IsHandleCreated AndAlso MyBase.SelectedTab IsNot Nothing Then CType(MyBase.SelectedTab, Control).Visible = True
                 End If
             Finally
                 _moving = False

@@ -778,6 +778,23 @@ Public Class JunctionFormsTests
         Assert.InRange(JctResults(j).PStagOut, 18.8824 - 0.002, 18.8824 + 0.002)
     End Sub
 
+    ' The compressor window hides its Thermal, De-Rating, Transient and Sizing tabs as it loads, with
+    ' the designer's selection on the fourth page; clicking its Status tab shows the Status page alone.
+    <Fact>
+    Public Sub CompressorStatusTabShowsOnlyItsPage()
+        Dim j As Integer = SolverTests.BuildJunctionModel(JunctionTypeEnum.PUMP, 1)
+        Dim StatusShown, OptionalShown As Boolean
+        SolverTests.SetInWindow(Of PumpForm)(j, Sub(f)
+                                                    f.TAB_Specs.SelectedTab = f.TAB_Status
+                                                    StatusShown = f.TAB_Status.Visible
+                                                    OptionalShown = f.TAB_Optional.Visible
+                                                    f.BTN_OK.PerformClick()
+                                                End Sub)
+
+        Assert.True(StatusShown)
+        Assert.False(OptionalShown)
+    End Sub
+
     ' Spray J2 (SolverTests.SprayDischargesToItsExitPressure: Cd 0.6 of 0.00392699 ft2 at the end of
     ' 50 ft x 0.1 ft from 20 psia), exit temperature 68 deg. F, its exit pressure box left empty, is
     ' undefined: Analysis > Run shows the checklist and runs nothing. With 14.7 psia typed it runs.
