@@ -454,6 +454,51 @@ Partial Friend Class CJctCommon
     End Sub
 
     ''' <summary>
+    ''' The junction types' GetPropertyDefinedString over their lists (NumPropDefs lines of
+    ''' PropDefString and PropDefStatus, 1 defined and 0 undefined): PrevLineNumber -2 resets the
+    ''' list to Size lines; another negative value counts the lines matching ReturnStatus (2 matches
+    ''' all) into PrevLineNumber; 0 or more returns the next matching line after that index, or
+    ''' sets PrevLineNumber to 0 when none is left.
+    ''' </summary>
+    Friend Shared Sub PropertyDefinedLine(ByVal Size As Integer, ByRef NumPropDefs As Integer, ByRef PropDefString() As String, ByRef PropDefStatus() As Integer, ByRef PrevLineNumber As Integer, ByVal ReturnStatus As Integer, ByVal DefinitionOnly As Boolean, ByRef DefinedString As String)
+        Dim TmpNumDef As Integer
+        Dim NumDefPrev As Integer
+
+        If PrevLineNumber = -2 Then
+            NumPropDefs = 0
+            ReDim PropDefString(Size)
+            ReDim PropDefStatus(Size)
+            Exit Sub
+        End If
+
+        NumDefPrev = 0
+        For TmpNumDef = IIf(PrevLineNumber < 0, 1, PrevLineNumber + 1) To NumPropDefs
+            If (PropDefStatus(TmpNumDef) = ReturnStatus) Or (ReturnStatus = 2) Then
+                If PrevLineNumber < 0 Then
+                    NumDefPrev = NumDefPrev + 1
+                Else
+                    If DefinitionOnly Then
+                        DefinedString = PropDefString(TmpNumDef)
+                    ElseIf PropDefStatus(TmpNumDef) = 0 Then
+                        DefinedString = PropDefString(TmpNumDef) & " = Undefined"
+                    Else
+                        DefinedString = PropDefString(TmpNumDef) & " = Defined"
+                    End If
+                    PrevLineNumber = TmpNumDef
+                    Exit Sub
+                End If
+            End If
+        Next TmpNumDef
+
+        If PrevLineNumber < 0 Then
+            PrevLineNumber = NumDefPrev
+        Else
+            PrevLineNumber = 0
+        End If
+        DefinedString = ""
+    End Sub
+
+    ''' <summary>
     ''' Lines of the junction's pop-up, from index 1 (index 0 unused), with the count in
     ''' NumPopUpLines: the type name and name, the special condition, the elevation, the type's own
     ''' lines, and with TypeFlag 1 or more the design alerts and notes.

@@ -369,48 +369,9 @@ Friend Class CJctScreen
         RemoveNonCustomData = InString
     End Function
 
-    ''' <summary>
-    ''' Iterator over the property-definition lines. PrevLineNumber -2 resets the list; another
-    ''' negative value counts the lines matching ReturnStatus (2 matches all) into PrevLineNumber;
-    ''' 0 or more returns the next matching line after that index, or sets PrevLineNumber to 0
-    ''' when none is left.
-    ''' </summary>
+    ''' <summary>Iterator over the property-definition lines (CJctCommon.PropertyDefinedLine), a list of up to 10 lines.</summary>
     Public Sub GetPropertyDefinedString(ByRef PrevLineNumber As Integer, ByRef ReturnStatus As Integer, ByRef DefinitionOnly As Boolean, ByRef DefinedString As String)
-        Dim TmpNumDef As Integer
-        Dim NumDefPrev As Integer
-
-        If PrevLineNumber = -2 Then
-            mvarNumPropDefs = 0
-            ReDim mvarPropDefString(10)
-            ReDim mvarPropDefStatus(10)
-            Exit Sub
-        End If
-
-        NumDefPrev = 0
-        For TmpNumDef = IIf(PrevLineNumber < 0, 1, PrevLineNumber + 1) To mvarNumPropDefs
-            If (mvarPropDefStatus(TmpNumDef) = ReturnStatus) Or (ReturnStatus = 2) Then
-                If PrevLineNumber < 0 Then
-                    NumDefPrev = NumDefPrev + 1
-                Else
-                    If DefinitionOnly Then
-                        DefinedString = mvarPropDefString(TmpNumDef)
-                    ElseIf mvarPropDefStatus(TmpNumDef) = 0 Then
-                        DefinedString = mvarPropDefString(TmpNumDef) & " = Undefined"
-                    Else
-                        DefinedString = mvarPropDefString(TmpNumDef) & " = Defined"
-                    End If
-                    PrevLineNumber = TmpNumDef
-                    Exit Sub
-                End If
-            End If
-        Next TmpNumDef
-
-        If PrevLineNumber < 0 Then
-            PrevLineNumber = NumDefPrev
-        Else
-            PrevLineNumber = 0
-        End If
-        DefinedString = ""
+        CJctCommon.PropertyDefinedLine(10, mvarNumPropDefs, mvarPropDefString, mvarPropDefStatus, PrevLineNumber, ReturnStatus, DefinitionOnly, DefinedString)
     End Sub
 
     ''' <summary>
