@@ -344,13 +344,15 @@ Partial Public Class MDI_Form
     End Sub
 
     ''' <summary>
-    ''' Called when another primary window becomes active: records it and rebuilds the menus.
+    ''' Called when another primary window becomes active: records it and rebuilds the menus, and
+    ''' for the workspace its object counts, which are not kept up to date while it is not active.
     ''' </summary>
     Public Sub ActiveContentChanged(ByVal frm As Control)
         Dim Window As PrimaryWindowEnum = GetPrimaryWindow(frm)
         If Window = PrimaryWindowEnum.MDI_WINDOW Then Exit Sub
         mvarPrimaryWindowActive = Window
         ChangeMenus(CInt(Window))
+        UpdateStatusBarObjectInfo(False)
     End Sub
 
     Public Sub DockPanelMain_ActiveContentChanged(ByVal sender As Object, ByVal e As System.EventArgs)
@@ -467,7 +469,8 @@ Partial Public Class MDI_Form
 
     ''' <summary>
     ''' Shows the number of pipes and junctions, and how many are selected, on the workspace
-    ''' status bar. Unless Force is set it is only done while the workspace is active.
+    ''' status bar. Unless Force is set it is only done while the workspace is active (it is done
+    ''' again as the workspace becomes active).
     ''' </summary>
     Public Sub UpdateStatusBarObjectInfo(Optional ByVal Force As Boolean = False)
         If FORMWorkspace Is Nothing Then Exit Sub

@@ -1072,4 +1072,29 @@ Public Class WorkspaceScenarioTests
         End Try
     End Sub
 
+    ' File, Open of the sample model (3 junctions, 2 pipes), then File, Merge of it from the Model
+    ' Data window: on the workspace's tab its status bar counts 4 pipes and 6 junctions, the
+    ' merged 2 and 3 selected.
+    <Fact>
+    Public Sub StatusBarCountsTheMergedModelOnTheWorkspacesTab()
+        Dim Sample As String = IO.Path.Combine(IO.Path.GetDirectoryName(GetType(MDI_Form).Assembly.Location), "Sample.aro")
+        Dialogs.AnswerFile(Sample)
+        ClickCommand(FORMMenus.tb_File_open)
+        ClickTab(FORMInput)
+        Dialogs.AnswerFile(Sample)
+        ClickCommand(FORMMenus.tb_File_Merge)
+        ClickTab(FORMWorkspace)
+        Assert.Equal("Pipes: 4 (2 selected)", FORMWorkspace.SB_PipeInfo.Text)
+        Assert.Equal("Junctions: 6 (3 selected)", FORMWorkspace.SB_JunctionInfo.Text)
+    End Sub
+
+    ''' <summary>A click on the tab of a primary window in the main window.</summary>
+    Private Shared Sub ClickTab(ByVal frm As Form)
+        Dim Page As Control = frm.Parent
+        While Not TypeOf Page Is TabPage
+            Page = Page.Parent
+        End While
+        CType(Page.Parent, TabControl).SelectedTab = CType(Page, TabPage)
+    End Sub
+
 End Class
