@@ -442,10 +442,11 @@ Partial Module GlobalMod
         SelectInvert = 2
     End Enum
 
+    ' The values of SystemData.DatabaseSource by which Load_ProjectFluids lists the project fluids.
     Public Enum DBType
-        dbCommercialDB = 0
-        dbCECalc = 1
-        dbCProps = 2
+        dbCommercialDB = DatabaseSourceEnum.AFTFluidDatabase
+        dbCECalc = DatabaseSourceEnum.SteamTables
+        dbCProps = DatabaseSourceEnum.ChempakDatabase
     End Enum
 
     Public Enum CheckValveTransient

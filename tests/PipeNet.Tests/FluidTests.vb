@@ -47,6 +47,52 @@ Public Class FluidTests
         Assert.InRange(PipeResults(1).Mdot, HandSteamFlow * 0.995, HandSteamFlow * 1.005)
     End Sub
 
+    ' The model above with steam picked, then an assigned flow J3 added, drawing 0.02 lbm/s from J1
+    ' through a second such pipe 1000 ft long, typed in its window: its Fluid list offers "Steam",
+    ' and with steam picked OK makes it defined. Hand, as above: Re 23160, f 0.02497,
+    ' Z 0.9939 at Pm = 17.44 psia, P3 = 14.888 psia at the pipe's end (static; with the inlet
+    ' velocity head of 0.018 psi taken off J1's 20 psia and the outlet's 0.024 psi added, 14.889
+    ' stagnation).
+    <Fact>
+    Public Sub AssignedFlowTypedWithSteamIsDefinedAndRuns()
+        Dim Listed As String() = Nothing
+        BuildTwoPressureModel(20, 400, 200, 0.1)
+        Dialogs.Answer(Of SystemPropertiesForm_Arrow)(
+            Sub(frm)
+                frm.OPT_Database_ASME.Checked = True
+                frm.BTN_OK.PerformClick()
+            End Sub)
+        Dialogs.AnswerMessage(DialogResult.Yes)
+        FORMMDI.MNU_AnalysisFluid()
+        Dim Api As New AFTAPI.AFTAPIService
+        Assert.Equal("", Api.AFTAPIAddJctByCoords(JunctionTypeEnum.FLOW_KNOWN, 3, 100, 400))
+        Assert.Equal("", Api.AFTAPIAddPipe(2, 1, 3))
+        AutoConnectAll(False)
+        With PipeObj(PipeIndexFromTag(2))
+            .LengthUnits = "feet" : .AddLengthSegment(1000) : .IDUnits = "feet" : .ID = 0.1 : .IsPipeDefined(True)
+        End With
+
+        Dialogs.Answer(Of FlowJctForm)(
+            Sub(f)
+                Listed = f.CMB_Fluid.Items.Cast(Of Object).Select(Function(i) f.CMB_Fluid.GetItemText(i)).ToArray()
+                f.OPT_Location_Outflow.Checked = True
+                f.TXT_Flow.Text = "0.02"
+                Change_ComboBox_ListIndex(f.CMB_FlowUnits, "lbm/sec", False, False, False)
+                Change_ComboBox_ListIndex(f.CMB_Fluid, "Steam", False, False, False)
+                f.BTN_OK.PerformClick()
+            End Sub)
+        FORMWorkspace.WorkspaceJctIndex = JctIndexFromTag(3)
+        OpenSpecWindow()
+        Assert.Equal({"Steam"}, Listed)
+        Assert.Equal("Steam", JctObj(JctIndexFromTag(3)).JFlowKnown.FluidName)
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(PipeResults(PipeIndexFromTag(2)).Mdot, 0.02 * 0.9999, 0.02 * 1.0001)
+        Assert.InRange(JctResults(JctIndexFromTag(3)).PStagIn, 14.888 - 0.01, 14.888 + 0.01)
+    End Sub
+
     ' A gas of molecular weight 28.9647 (R = 53.353) whose density table gives 0.0850 lbm/ft3 at
     ' 14.7 psia and 0.1200 at 20 psia at 68 deg. F (each a straight line in deg. F), the Table state
     ' model picked in System Properties, from 20 to 14.7 psia through 50 ft of 0.1 ft pipe. Hand: at
