@@ -33,13 +33,13 @@ Partial Friend Class CPipe
         optiFLAG_RESTORE_SIZING_LIMIT = optlevelEnum.optlevelDiscrete + 1
     End Enum
 
-    ' Heat transfer models of a pipe.
+    ' Heat transfer models of a pipe, as HeatTransferModel holds them (the pipe window's list).
     Private Enum HeatModelTypeEnum
-        heatModelTypeIsothermal = 0
-        heatModelTypeAdiabatic = 1
-        heatModelTypeConstantHeatFlux = 2
-        heatModelTypeConstantHeatRate = 3
-        heatModelTypeConvective = 4
+        heatModelTypeAdiabatic = 0
+        heatModelTypeIsothermal = 1
+        heatModelTypeConvective = 2
+        heatModelTypeConstantHeatFlux = 3
+        heatModelTypeConstantHeatRate = 4
         heatModelTypeConvectiveHeatFlux = 5
     End Enum
 

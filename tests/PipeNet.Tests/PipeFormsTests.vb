@@ -46,6 +46,43 @@ Public Class PipeFormsTests
         Assert.Equal("Link Basis Pipe", Link)
     End Sub
 
+    ' Edit, Global Pipe Edit: the edit pipe's window given each heat transfer model in turn (the
+    ' isothermal and convective ones 100 deg. F around, the constant heat flux -200 Btu/hr-ft2, the
+    ' constant heat rate -200 Btu/hr), the grid's Heat Transfer Model row names that model, with
+    ' the model's own row after it; the last, applied to pipe 1, is stored as its model (4).
+    <Fact>
+    Public Sub GlobalPipeEditNamesEachHeatTransferModel()
+        BuildTwoPressureModel()
+        Dim Shown As New List(Of String)
+        Dialogs.Answer(Of GlobalPipeForm)(
+            Sub(f)
+                For Each Model As String() In {New String() {"0", "", ""}, New String() {"1", "100", "deg. F"}, New String() {"2", "100", "deg. F"}, New String() {"3", "-200", "Btu/hr-ft2"}, New String() {"4", "-200", "Btu/hr"}}
+                    Dialogs.Answer(Of PipeForm)(
+                        Sub(frm)
+                            frm.CMB_HeatTransferModel.SelectedIndex = frm.CMB_HeatTransferModel.AFTListGetIndex(CInt(Model(0)))
+                            frm.TXT_TAmb.Text = Model(1)
+                            Change_ComboBox_ListIndex(frm.CMB_TAmbUnits, Model(2), False, False, False)
+                            frm.BTN_OK.PerformClick()
+                        End Sub)
+                    f.BTN_OpenSpecWindow.PerformClick()
+                    With f.GRD_SpecificPipeChanges
+                        For Row As Integer = 0 To .Rows - 2
+                            If .TextMatrix(Row, 3) = "Heat Transfer Model" Then Shown.Add(.TextMatrix(Row, 4) & ": " & .TextMatrix(Row + 1, 3) & " " & .TextMatrix(Row + 1, 4))
+                        Next
+                    End With
+                Next
+                f.LST_Pipes.SetItemChecked(0, True)
+                f.BTN_SelectData_All.PerformClick()
+                f.BTN_ApplyChanges.PerformClick()
+                f.BTN_OK.PerformClick()
+            End Sub)
+        FORMMDI.MNU_EditGlobalPipes()
+        Assert.Equal({"Changes completed."}, Dialogs.Messages)
+        Assert.Equal({"Adiabatic: Insulation Type None", "Isothermal: Ambient Temperature 100 deg. F", "Convective Heat Transfer: Ambient Temperature 100 deg. F", "Constant Heat Flux: Heat Flux -200 Btu/hr-ft2", "Constant Heat Rate: Heat Rate -200 Btu/hr"}, Shown)
+        Assert.Equal(4, PipeObj(1).HeatTransferModel)
+        Assert.Equal(-200.0!, PipeObj(1).U)
+    End Sub
+
     <Fact>
     Public Sub PipeWindowOkStoresLengthDiameterAndLosses()
         BuildTwoPressureModel()
