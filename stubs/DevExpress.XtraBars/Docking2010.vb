@@ -695,10 +695,7 @@ Namespace DevExpress.XtraBars.Docking2010.Views.Tabbed
                     End If
                     d.Control.Visible = True
                 End If
-                If d.Page.Parent IsNot g.Tabs Then
-                    If HostOf(d) IsNot Nothing Then HostOf(d).TabPages.Remove(d.Page)
-                    g.Tabs.TabPages.Add(d.Page)
-                End If
+                If d.Page.Parent IsNot g.Tabs Then MovePage(d, g.Tabs)
                 d.UpdatePage()
             Next
         End Sub
@@ -713,6 +710,18 @@ Namespace DevExpress.XtraBars.Docking2010.Views.Tabbed
                 Else
                     DocumentGroups(i).Tabs.Bounds = Rectangle.FromLTRB(0, mArea.Height * i \ n, mArea.Width, mArea.Height * (i + 1) \ n)
                 End If
+            Next
+        End Sub
+
+        ' Takes the document's page out of its tabs and into Tabs (none when Nothing). Mono selects a page
+        ' as pages go and come without showing it, so each side's selected page is shown; before the
+        ' handle is made Mono shows only the page then selected, so none is shown there.
+        Private Sub MovePage(d As BaseDocument, Tabs As DocumentsHost)
+            Dim From = HostOf(d)
+            If From IsNot Nothing Then From.TabPages.Remove(d.Page)
+            If Tabs IsNot Nothing Then Tabs.TabPages.Add(d.Page)
+            For Each t In {From, Tabs}
+                If t IsNot Nothing AndAlso t.IsHandleCreated AndAlso t.SelectedTab IsNot Nothing Then t.SelectedTab.Show()
             Next
         End Sub
 
@@ -779,9 +788,7 @@ Namespace DevExpress.XtraBars.Docking2010.Views.Tabbed
                 g.Items.RemoveAll(Function(x) x Is d)
             Next
             If d.Page IsNot Nothing Then
-                If Tabs IsNot Nothing Then Tabs.TabPages.Remove(d.Page)
-                ' Mono selects the page after a removed selected one without showing it.
-                If Tabs IsNot Nothing AndAlso Tabs.SelectedTab IsNot Nothing Then Tabs.SelectedTab.Show()
+                MovePage(d, Nothing)
                 d.Page.Controls.Clear()
                 d.Page.Dispose()
                 d.Page = Nothing
@@ -808,7 +815,7 @@ Namespace DevExpress.XtraBars.Docking2010.Views.Tabbed
             Dim e As New DocumentCancelEventArgs(d)
             RaiseEvent BeginFloating(Me, e)
             If e.Cancel Then Return False
-            If HostOf(d) IsNot Nothing Then HostOf(d).TabPages.Remove(d.Page)
+            MovePage(d, Nothing)
             Dim f As New Form With {.Text = If(d.Caption <> "", d.Caption, If(d.Tag IsNot Nothing, d.Tag.ToString(), "")),
                                     .ClientSize = If(d.FloatSize, New Size(640, 480)), .ShowInTaskbar = False}
             If d.FloatLocation.HasValue Then

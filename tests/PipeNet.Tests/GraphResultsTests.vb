@@ -637,4 +637,45 @@ Public Class GraphResultsTests
         Assert.Equal({14.8, 14.7}, Points(FORMGraph.GRA_Data.Series(0)).Select(Function(p) Math.Round(p.Values(0), 4)))
         Assert.True(FORMGraph.GRA_Data.Visible)
     End Sub
+
+    ' Pipe 1's profile kept in the graph list as PipeOne and that of pipes 2 and 3 as BothPipes (J3
+    ' at 500 ft: laminar isothermal air, Re 920, so p^2 falls evenly, sqrt((14.8^2 + 14.7^2) / 2) =
+    ' 14.75008 psia), PipeOne opened from the list in its own tab (the graph guide, which the list's
+    ' double-click reads, shown as on entering Graph Results), then the document tab's menu: Two Vertical Tab Groups, Two
+    ' Horizontal Tab Groups and Reset to Single Tab Group each leave every group's selected graph
+    ' shown (its chart visible, with every parent) and drawn with its values.
+    <Fact>
+    Public Sub TabGroupsShowTheirSelectedGraphs()
+        RunBranchPath()
+        Dim Start As Date = Now
+        While FormGraphGuide Is Nothing AndAlso Now < Start.AddSeconds(5)
+            Application.DoEvents()
+        End While
+        ProfileOf()
+        For Each Name As String In {"PipeOne", "BothPipes"}
+            For Row As Integer = 0 To 2
+                FORMGraphData.chklst_ProfilePipes.SetItemChecked(Row, (Row = 0) = (Name = "PipeOne"))
+            Next
+            FORMGraphData.btn_Apply.PerformClick()
+            Dialogs.Answer(Of NameForm)(Sub(f)
+                                            f.TXT_Name.Text = Name
+                                            f.DialogResult = DialogResult.OK
+                                        End Sub)
+            FORMMenus.tb_gr_Create.PerformClick()
+        Next
+        With FORMMDI.GraphList.lst_Current
+            .SelectedNode = .Nodes(0).Nodes(0)
+            GetType(TreeView).GetMethod("OnNodeMouseDoubleClick", Hidden).Invoke(FORMMDI.GraphList.lst_Current, {New TreeNodeMouseClickEventArgs(.SelectedNode, MouseButtons.Left, 2, 0, 0)})
+        End With
+        Dim View As DevExpress.XtraBars.Docking2010.Views.Tabbed.TabbedView = FormGraphTabber.TabbedView1
+        Dim Menu As DevExpress.Utils.Menu.DXPopupMenu = Nothing
+        AddHandler View.PopupMenuShowing, Sub(s, e) Menu = CType(e.Menu, DevExpress.Utils.Menu.DXPopupMenu)
+        For Each Cmd As String In {"Two Vertical Tab Groups", "Two Horizontal Tab Groups", "Reset to Single Tab Group"}
+            GetType(Control).GetMethod("OnMouseUp", Hidden).Invoke(FORMGraph.docTabMain.Control.Parent.Parent, {New MouseEventArgs(MouseButtons.Right, 1, 20, 10, 0)})
+            Menu.Items.Cast(Of DevExpress.Utils.Menu.DXMenuItem)().Single(Function(i) i.Caption = Cmd).GenerateClickEvent()
+            Dim Shown As List(Of DevExpress.XtraCharts.ChartControl) = View.Documents.Where(Function(d) CType(d.Control.Parent.Parent, TabControl).SelectedTab Is d.Control.Parent).Select(Function(d) CType(d.Control, GraphTilerUC).ActiveGraph.GRA_Data).ToList()
+            Assert.All(Shown, Sub(c) Assert.True(c.Visible, Cmd))
+            Assert.Equal(If(Cmd.StartsWith("Two"), {"14.8 14.75008 14.75008 14.7", "14.8 14.7"}, {"14.8 14.7"}), Shown.Select(Function(c) String.Join(" ", Points(c.Series(0)).Select(Function(p) Math.Round(p.Values(0), 5)))))
+        Next
+    End Sub
 End Class
