@@ -540,7 +540,14 @@ Namespace Northwoods.Go
             Using f As Font = MakeFont()
                 Using br As New SolidBrush(TextColor)
                     Using sf As StringFormat = MakeFormat()
-                        g.DrawString(DisplayText(), f, br, b, sf)
+                        ' Fitted at scale 1, the text may come out a little wider drawn scaled: it wraps
+                        ' at the wrapping width it was measured with, not at its fitted box (Near, Center, Far kept).
+                        Dim r As RectangleF = b
+                        If mAutoResizes AndAlso mWrapping AndAlso b.Width < mWrappingWidth Then
+                            r.X -= (mWrappingWidth - b.Width) * CInt(sf.Alignment) / 2
+                            r.Width = mWrappingWidth
+                        End If
+                        g.DrawString(DisplayText(), f, br, r, sf)
                     End Using
                 End Using
             End Using

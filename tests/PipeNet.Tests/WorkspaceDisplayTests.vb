@@ -196,6 +196,25 @@ Public Class WorkspaceDisplayTests
         LabelRight()
     End Sub
 
+    ' A branch J1 dropped from the toolbox, then the workspace's Zoom In (110 %): its label is
+    ' drawn whole, the "1" in the right third of the box fitted to "J1" (only "J" was drawn: the
+    ' text drawn at 110 % came out a little wider than the box fitted at 100 % and the "1" wrapped
+    ' onto a line below it, not drawn).
+    <Fact>
+    Public Sub JunctionLabelIsWholeWhenZoomed()
+        DropBranch(New Drawing.PointF(416, 316))
+        WorkspaceScenarioTests.ClickCommand(FORMMenus.tb_Workspace_ZoomIn)
+        Assert.Equal(1.1!, FORMWorkspace.DiagramWS.DocScale)
+        With JctObj(1).GoJunction.RENVEVIALabel
+            Assert.Equal("J1", .Text)
+            Dim Right As Drawing.Point = FORMWorkspace.DiagramWS.ConvertDocToView(New Drawing.PointF(.Left + .Width * 2 / 3, .Top))
+            Dim Size As Drawing.Size = FORMWorkspace.DiagramWS.ConvertDocToView(.Bounds).Size
+            Using Picture As Drawing.Bitmap = FORMWorkspace.DiagramWS.GetBitmap()
+                Assert.Contains(True, From x In Enumerable.Range(Right.X, Size.Width \ 3) From y In Enumerable.Range(Right.Y, Size.Height) Select Picture.GetPixel(x, y).GetBrightness() < 0.9)
+            End Using
+        End With
+    End Sub
+
     ' The colour map layer's settings, as in FlowColorMap: Mass Flow Rate, lbm/min, 5 conditions. The
     ' bands run from P2's flow to P1's in fifths, blue, cyan, green, yellow, red (hues 240 to 0
     ' deg.), each shown in the Pipe Color column (they went to the hidden column 0); P1 is drawn
