@@ -24,7 +24,6 @@ Friend Class CAnnotation
     Public Locked As Boolean
     Public Selected As Boolean
     Public LineClicked As Boolean
-    Public ShowLine As Integer
     Public ImageKeepAspect As Boolean
     Public ImageStretch As Boolean
     Public ContentAlignment As System.Drawing.ContentAlignment = System.Drawing.ContentAlignment.MiddleCenter
@@ -38,6 +37,7 @@ Friend Class CAnnotation
             Dim p As New PointF(goAnnot.Left + goAnnot.Width / 2, goAnnot.Bottom)
             NewLine.AddPoint(p)
             NewLine.AddPoint(p)
+            NewLine.Visible = False
             goAnnot.Line = NewLine
             goAnnot.ShowText = True
             goAnnot.BorderShow = True
@@ -157,6 +157,15 @@ Friend Class CAnnotation
         End Get
         Set(ByVal value As Integer)
             mvarGoAnnotation.BorderCornerRadius = value
+        End Set
+    End Property
+
+    Public Property ShowLine() As Integer
+        Get
+            Return CInt(mvarGoAnnotation.Line.Visible)
+        End Get
+        Set(ByVal value As Integer)
+            mvarGoAnnotation.Line.Visible = (value <> 0)
         End Set
     End Property
 

@@ -77,6 +77,53 @@ Public Class WorkspaceDisplayTests
         Assert.Equal("Note", Text)
     End Sub
 
+    ' Edit, Create Annotation, a box dragged from (192, 192) to (352, 256), the text "Loop J2-J5",
+    ' Border unticked, Show Line ticked and the line's start put at the box's top centre, OK: the
+    ' line from the top centre (272, 192) to the bottom centre (272, 256) is drawn, black at (272,
+    ' 200). The box double-clicked, Show Line unticked, OK: no line is drawn there, white; nor once
+    ' the model is saved and reopened (the line stayed, black, both times).
+    <Fact>
+    Public Sub AnnotationLineIsShownOnlyWhenTicked()
+        FORMMDI.MNU_EditCreateAnnotation()
+        AnswerAnnotation(Sub(f)
+                             f.txtLabel.Text = "Loop J2-J5"
+                             f.CHK_ShowTextBox.Checked = False
+                             f.CHK_ShowLine.Checked = True
+                             f.chkStartPoint.Value = Drawing.ContentAlignment.TopCenter
+                             f.BTN_OK.PerformClick()
+                         End Sub)
+        Mouse(1, New Drawing.PointF(192, 192), New Drawing.PointF(352, 256), New Drawing.PointF(352, 256))
+        Dim Line As New Drawing.PointF(272, 200)
+        Assert.Equal(Drawing.Color.Black.ToArgb(), Drawn(Line).ToArgb())
+        AnswerAnnotation(Sub(f)
+                             f.CHK_ShowLine.Checked = False
+                             f.BTN_OK.PerformClick()
+                         End Sub)
+        Mouse(2, New Drawing.PointF(216, 248), New Drawing.PointF(216, 248))
+        Assert.Equal(Drawing.Color.White.ToArgb(), Drawn(Line).ToArgb())
+        Dialogs.AnswerFile(TempFile("Annotation.aro"))
+        FORMMDI.MNU_FileSaveAs()
+        FORMMDI.MNU_FileNew()
+        FORMMDI.MNU_FilePrevious(1)
+        Assert.Equal("Loop J2-J5", AnnotationMgr(1).Text)
+        Assert.Equal(Drawing.Color.White.ToArgb(), Drawn(Line).ToArgb())
+    End Sub
+
+    ' The annotation window answered with Act once its Shown handler has run, as a user answers it
+    ' (the handler lets messages through, then sets the preview's line); Mono marks a form shown
+    ' in this field.
+    Private Shared Sub AnswerAnnotation(ByVal Act As Action(Of AnnotationForm))
+        Dialogs.Answer(Of AnnotationForm)(Sub(f)
+                                                Dim Wait As New Timer With {.Interval = 20}
+                                                AddHandler Wait.Tick, Sub()
+                                                                          If Not CBool(GetType(Form).GetField("shown_raised", Hidden).GetValue(f)) Then Return
+                                                                          Wait.Dispose()
+                                                                          Act(f)
+                                                                      End Sub
+                                                Wait.Start()
+                                            End Sub)
+    End Sub
+
     ' Arrange, Orthogonal, answered OK, turns the pipe from J2 (416, 96) to a branch J3 at
     ' (288, 288), icon centres, into two legs: down from J2 to the corner (416, 288), then across
     ' to J3.
