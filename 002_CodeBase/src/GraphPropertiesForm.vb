@@ -578,12 +578,12 @@ Partial Friend Class GraphPropertiesForm
             If Double.TryParse(CStr(InputCell.Value), Value) = False Then Continue For     ' Skip strings and non-numbers
             If Double.IsNaN(Value) = True Then Continue For           ' Skip non-numbers
             If Double.IsInfinity(Value) = True Then Continue For      ' Skip infinity
-            ' Values at or below the TP_NOVALS flag value are error markers and are not plotted,
-            ' but X still advances past them.
+            ' Values at or below the TP_NOVALS flag value are error markers and are not plotted;
+            ' X is each row's own input value, so a skipped row moves no later point.
             If Value > GetSpecialOutputFlags(ErrorFlags.TP_NOVALS, True) Then      ' Skip special error cases
                 Property1Units = OutputData.ShownParameters(ParamIndex).Units
                 ConvertDependentValue(Value, Property1Units, DependentProperty1)
-                Property1.Points.AddXY(RangeValue, Value)
+                Property1.Points.AddXY(RangeValue + (RowCalc - 1) * RangeIncrement, Value)
                 NumDataPoints += 1
                 ' The first plotted value seeds both bounds, since no comparison with NaN can
                 ' settle a minimum or maximum.
@@ -592,7 +592,6 @@ Partial Friend Class GraphPropertiesForm
                 Minimum = CommonNumbers.Minimum(Minimum, Value)
                 Maximum = CommonNumbers.Maximum(Maximum, Value)
             End If
-            RangeValue += RangeIncrement
         Next RowCalc
 
         ' Returning False makes GenerateGraph clear the chart, so no graph is left with an empty
@@ -816,14 +815,13 @@ Partial Friend Class GraphPropertiesForm
                 If Value > GetSpecialOutputFlags(ErrorFlags.TP_NOVALS, True) Then      ' Skip special error cases
                     Property2Units = OutputData.ShownParameters(ParamIndex).Units
                     ConvertDependentValue(Value, Property2Units, DependentProperty2)
-                    Property2.Points.AddXY(RangeValue, Value)
+                    Property2.Points.AddXY(RangeValue + (RowCalc - 1) * RangeIncrement, Value)
                     NumDataPoints += 1
                     If Double.IsNaN(Minimum) Then Minimum = Value
                     If Double.IsNaN(Maximum) Then Maximum = Value
                     Minimum = CommonNumbers.Minimum(Minimum, Value)
                     Maximum = CommonNumbers.Maximum(Maximum, Value)
                 End If
-                RangeValue += RangeIncrement
             Next RowCalc
 
             ' Check to see that the axis was actually created

@@ -519,6 +519,39 @@ Public Class JobTests
         Assert.Equal(New Drawing.Size(1169, 827), Pages.Single().Image.Size)
     End Sub
 
+    ' Water at 100 bar, 440 to 290 deg. C by -50 (824 to 554 deg. F): the superheat is N/A above Tc
+    ' (373.9 deg. C) and, from Tsat(10 MPa) = 584.149 K = 311.0 deg. C by IAPWS-IF97, 52.2009 and
+    ' -37.7991 deg. F at 644 and 554 deg. F, where each axis of the graph plots it.
+    <Fact>
+    Public Sub GraphPlotsValuesAfterNACellsAtTheirOwnRows()
+        Dim Plotted As New List(Of DataVisualization.Charting.DataPoint())
+        PickFluid("water")
+        Assert.True(Calculate(inputmodeEnum.inputmode2ndRange, propertyEnum.propertyPressure, "bar", {"100"},
+                              propertyEnum.propertyTemperature, "deg. C", {"440", "290", "-50"}))
+        Dialogs.Answer(Of GraphPropertiesForm)(
+            Sub(frm)
+                For Each Pair As propertyEnum() In {New propertyEnum() {propertyEnum.propertyTSuperSub, propertyEnum.propertyDensity},
+                                                    New propertyEnum() {propertyEnum.propertyDensity, propertyEnum.propertyTSuperSub}}
+                    frm.BTN_Parameters.PerformClick()
+                    frm.CHK_UseSecondaryAxis.Checked = True
+                    frm.CMB_DependentProperty1.AFTListSetSelectedItem(CInt(Pair(0)))
+                    Raise(frm.CMB_DependentProperty1, "OnSelectionChangeCommitted", EventArgs.Empty)
+                    frm.CMB_DependentProperty2.AFTListSetSelectedItem(CInt(Pair(1)))
+                    Raise(frm.CMB_DependentProperty2, "OnSelectionChangeCommitted", EventArgs.Empty)
+                    frm.BTN_Parameters_Apply.PerformClick()
+                    Plotted.Add(frm.GRA_Curve.Series(If(Pair(0) = propertyEnum.propertyTSuperSub, 0, 1)).Points.ToArray())
+                Next
+                frm.BTN_Close.PerformClick()
+            End Sub)
+        MainForm.MNU_Tools_Graph.PerformClick()
+
+        For Each Points As DataVisualization.Charting.DataPoint() In Plotted
+            Assert.Equal({644.0, 554.0}, Points.Select(Function(p) Math.Round(p.XValue, 6)))
+            Assert.InRange(Points(0).YValues(0), 52.2009 - 0.05, 52.2009 + 0.05)
+            Assert.InRange(Points(1).YValues(0), -37.7991 - 0.05, -37.7991 + 0.05)
+        Next
+    End Sub
+
     <Fact>
     Public Sub ExitWritesLastFilesToIni()
         Dim CpvFile As String = TempFile("Saved.cpv")
