@@ -583,6 +583,32 @@ Partial Friend Class CJctCheckValve
     End Sub
 
     ''' <summary>
+    ''' A check valve takes two pipes, one in and one out (one positive and one negative pipe
+    ''' number); appends a "Pipe Connections" line.
+    ''' </summary>
+    Public Function JctConnectionsOK(ByRef Parent As CJctCommon) As Boolean
+        JctConnectionsOK = (Parent.NumberOfPipes = 2 And System.Math.Sign(Parent.PipeNumber(1)) + System.Math.Sign(Parent.PipeNumber(2)) = 0 And Parent.PipeNumber(1) <> 0)
+        If NumJctTypePipes <> Parent.NumberOfPipes Then NumJctTypePipes = Parent.NumberOfPipes
+
+        mvarNumPropDefs = mvarNumPropDefs + 1
+        mvarPropDefString(mvarNumPropDefs) = "Pipe Connections"
+        mvarPropDefStatus(mvarNumPropDefs) = If(JctConnectionsOK, 1, 0)
+    End Function
+
+    ''' <summary>
+    ''' The loss the check valve window asks for: a Cv or Kv above 0, a K not negative (an empty
+    ''' box is stored as -1; the resistance curve keeps 0). Appends its line, 1 defined and 0
+    ''' undefined.
+    ''' </summary>
+    Public Function JctPropertiesOK(ByRef Parent As CJctCommon, ByRef AllowExtendedResults As Boolean) As Boolean
+        JctPropertiesOK = If(LossType = 0 Or LossType = 7, LossValueUser > 0, LossValueUser >= 0)
+
+        mvarNumPropDefs = mvarNumPropDefs + 1
+        mvarPropDefString(mvarNumPropDefs) = "Loss Value"
+        mvarPropDefStatus(mvarNumPropDefs) = If(JctPropertiesOK, 1, 0)
+    End Function
+
+    ''' <summary>
     ''' Needs a snapshot made by MakeTempJctTypeMDSettings. With ClearTempOnly only the snapshot is
     ''' dropped and the current parameters are left as they are.
     ''' </summary>

@@ -620,6 +620,53 @@ Partial Friend Class CJctTank
 
     End Sub
 
+    ''' <summary>
+    ''' A tank takes one pipe or more, in either direction; appends a "Pipe Connections" line.
+    ''' </summary>
+    Public Function JctConnectionsOK(ByRef Parent As CJctCommon) As Boolean
+        JctConnectionsOK = (Parent.NumberOfPipes >= 1)
+        If NumJctTypePipes <> Parent.NumberOfPipes Then NumJctTypePipes = Parent.NumberOfPipes
+
+        mvarNumPropDefs = mvarNumPropDefs + 1
+        mvarPropDefString(mvarNumPropDefs) = "Pipe Connections"
+        mvarPropDefStatus(mvarNumPropDefs) = If(JctConnectionsOK, 1, 0)
+    End Function
+
+    ''' <summary>
+    ''' The entries the tank window asks for: the surface pressure and temperature (their units
+    ''' "None" when left empty) and, for an event-started transient, the event values. Appends a
+    ''' line for each, 1 defined and 0 undefined.
+    ''' </summary>
+    Public Function JctPropertiesOK(ByRef Parent As CJctCommon, ByRef AllowExtendedResults As Boolean) As Boolean
+        Dim Result As Boolean = True
+
+        mvarNumPropDefs = mvarNumPropDefs + 1
+        mvarPropDefString(mvarNumPropDefs) = "Pressure"
+        mvarPropDefStatus(mvarNumPropDefs) = If(UnitsExist(SurfacePressureUnits), 1, 0)
+        If Not UnitsExist(SurfacePressureUnits) Then Result = False
+
+        mvarNumPropDefs = mvarNumPropDefs + 1
+        mvarPropDefString(mvarNumPropDefs) = "Temperature"
+        mvarPropDefStatus(mvarNumPropDefs) = If(UnitsExist(TemperatureUnits), 1, 0)
+        If Not UnitsExist(TemperatureUnits) Then Result = False
+
+        ' As the other junction types with events: one event value, or the first and second.
+        If AbsoluteTime >= 1 And PIPEMod.EventParameterType(EventParameter(0)) <= 2 Then
+            mvarNumPropDefs = mvarNumPropDefs + 1
+            mvarPropDefString(mvarNumPropDefs) = If(AbsoluteTime = 1, "Event Value", "First Event Value")
+            mvarPropDefStatus(mvarNumPropDefs) = If(UnitsExist(EventValueUnits(0)), 1, 0)
+            If Not UnitsExist(EventValueUnits(0)) Then Result = False
+        End If
+        If AbsoluteTime >= 2 And PIPEMod.EventParameterType(EventParameter(1)) <= 2 Then
+            mvarNumPropDefs = mvarNumPropDefs + 1
+            mvarPropDefString(mvarNumPropDefs) = "Second Event Value"
+            mvarPropDefStatus(mvarNumPropDefs) = If(UnitsExist(EventValueUnits(1)), 1, 0)
+            If Not UnitsExist(EventValueUnits(1)) Then Result = False
+        End If
+
+        JctPropertiesOK = Result
+    End Function
+
     Public Sub ResetJctTypeMDToTempSettings(Optional ByRef ClearTempOnly As Boolean = False)
         If EXE_Mode Then On Error Resume Next
 

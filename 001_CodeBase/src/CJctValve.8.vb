@@ -199,4 +199,52 @@ Partial Friend Class CJctValve
         JctConnectionsOK = Result
     End Function
 
+    ''' <summary>
+    ''' The entries the valve window asks for: an exit valve's exit pressure, the loss (a Cv or Kv
+    ''' above 0, which an emptied box leaves at 0; a K or the user's 3-K or equivalent length
+    ''' values not negative, -1 where never given) and, for an event-started transient, the event
+    ''' values. Appends a line for each, 1 defined and 0 undefined.
+    ''' </summary>
+    Public Function JctPropertiesOK(ByRef Parent As CJctCommon, ByRef AllowExtendedResults As Boolean) As Boolean
+        Dim Result As Boolean = True
+        Dim Defined As Boolean
+
+        If ExitType <> 0 Then
+            mvarNumPropDefs = mvarNumPropDefs + 1
+            mvarPropDefString(mvarNumPropDefs) = "Exit Pressure"
+            mvarPropDefStatus(mvarNumPropDefs) = If(UnitsExist(BackPressureUnits), 1, 0)
+            If Not UnitsExist(BackPressureUnits) Then Result = False
+        End If
+
+        Select Case ValveSource
+            Case valveSourceEnum.valveSourceDarby3K
+                Defined = Darby3KLossType <> 11 Or (LossValueUser >= 0 And LossValueUser2 >= 0 And LossValueUser3 >= 0)
+            Case valveSourceEnum.valveSourceEquivLength
+                Defined = EquivLengthLossType <> 3 Or LossValueUser >= 0
+            Case Else
+                ' Cv or Kv, else a K (the resistance curve keeps 0: an empty curve is no loss).
+                Defined = If(LossType = 0 Or LossType = 7, LossValueUser > 0, LossValueUser >= 0)
+        End Select
+        mvarNumPropDefs = mvarNumPropDefs + 1
+        mvarPropDefString(mvarNumPropDefs) = "Loss Value"
+        mvarPropDefStatus(mvarNumPropDefs) = If(Defined, 1, 0)
+        If Not Defined Then Result = False
+
+        ' As the other junction types with events: one event value, or the first and second.
+        If AbsoluteTime >= 1 And PIPEMod.EventParameterType(EventParameter(0)) <= 2 Then
+            mvarNumPropDefs = mvarNumPropDefs + 1
+            mvarPropDefString(mvarNumPropDefs) = If(AbsoluteTime = 1, "Event Value", "First Event Value")
+            mvarPropDefStatus(mvarNumPropDefs) = If(UnitsExist(EventValueUnits(0)), 1, 0)
+            If Not UnitsExist(EventValueUnits(0)) Then Result = False
+        End If
+        If AbsoluteTime >= 2 And PIPEMod.EventParameterType(EventParameter(1)) <= 2 Then
+            mvarNumPropDefs = mvarNumPropDefs + 1
+            mvarPropDefString(mvarNumPropDefs) = "Second Event Value"
+            mvarPropDefStatus(mvarNumPropDefs) = If(UnitsExist(EventValueUnits(1)), 1, 0)
+            If Not UnitsExist(EventValueUnits(1)) Then Result = False
+        End If
+
+        JctPropertiesOK = Result
+    End Function
+
 End Class

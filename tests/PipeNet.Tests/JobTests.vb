@@ -925,6 +925,8 @@ Public Class JobTests
         SystemData.ProjectFluid(1) = New CFluid
         SystemData.ProjectFluid(1).FluidName = "air"
         SystemData.NumberOfProjectFluids = 1
+        ' A valve of K 1 (its window's K box), set closed.
+        JctObj(JctIndexFromTag(2)).JValve.LossValueUser = 1
         JctObj(JctIndexFromTag(2)).SpecialCondition = 1
         Assert.True(JctObj(JctIndexFromTag(2)).IsJctDefined(False, False))
         SetModelStatus(False, True, False)

@@ -834,4 +834,41 @@ Public Class JunctionFormsTests
         Assert.InRange(JctResults(j).PStagIn, 17.9889 - 0.002, 17.9889 + 0.002)
     End Sub
 
+    ' Tank J2 at the end of pipe 1 (SolverTests.BuildJunctionModel: 20 psia, 68 deg. F, 50 ft x 0.1
+    ' ft), left as its window opens (pressure and temperature empty), is undefined: its Status tab
+    ' lists both, Analysis > Run shows the checklist and runs nothing. With 14.7 psia and 68 deg. F
+    ' typed it runs. Hand (the isothermal law of SolverTests, Colebrook smooth): 0.177292 lbm/s (Re
+    ' 185260, f 0.015874).
+    <Fact>
+    Public Sub TankLeftEmptyIsUndefined()
+        Dim j As Integer = SolverTests.BuildJunctionModel(JunctionTypeEnum.TANK, 0)
+        Dim Listed As String() = Nothing
+        SolverTests.SetInWindow(Of TankForm)(j, Sub(f)
+                                                    f.TAB_Specs.SelectedTab = f.TAB_Status
+                                                    Listed = f.LST_Undefined.Items.Cast(Of Object).Select(Function(i) Trim(f.LST_Undefined.GetItemText(i))).ToArray()
+                                                    f.BTN_OK.PerformClick()
+                                                End Sub)
+        Dim Shown As Boolean
+        Dialogs.Answer(Of CheckListForm)(Sub(f)
+                                             Shown = True
+                                             f.BTN_Close.PerformClick()
+                                         End Sub)
+        FORMMDI.MNU_AnalysisRun()
+        Assert.Equal({"1)   Pressure", "2)   Temperature"}, Listed)
+        Assert.True(Shown)
+        Assert.False(FORMMDI(ChecklistEnum.checkListDefinePipesJcts))
+        Assert.False(SolverConverged)
+        SolverTests.SetInWindow(Of TankForm)(j, Sub(f)
+                                                    f.TXT_TankPressure.Text = "14.7"
+                                                    Change_ComboBox_ListIndex(f.CMB_TankPressureUnits, "psia", False, False, False)
+                                                    f.TXT_TankTemperature.Text = "68"
+                                                    Change_ComboBox_ListIndex(f.CMB_TankTemperatureUnits, "deg. F", False, False, False)
+                                                    f.BTN_OK.PerformClick()
+                                                End Sub)
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(PipeResults(1).Mdot, 0.177292 * 0.999, 0.177292 * 1.001)
+    End Sub
+
 End Class

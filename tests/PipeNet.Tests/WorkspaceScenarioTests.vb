@@ -811,8 +811,8 @@ Public Class WorkspaceScenarioTests
     End Sub
 
     ' View, List Undefined Objects shows the workspace's panel at its right with the objects not yet
-    ' defined: the three pipes, which have no length or diameter, and the assigned pressures J1 and
-    ' J4, which have no pressure; the command again hides it.
+    ' defined: the three pipes, which have no length or diameter, the assigned pressures J1 and J4,
+    ' which have no pressure, and the valve J3, which has no loss; the command again hides it.
     <Fact>
     Public Sub ListUndefinedObjectsShowsTheUndefinedObjects()
         BuildFourJunctionModel(100)
@@ -820,7 +820,7 @@ Public Class WorkspaceScenarioTests
         Assert.True(FORMWorkspace.pnlUndefined.Visible)
         Assert.Same(FORMWorkspace.pnlUndefined, FORMWorkspace.UndefinedObjectsForm1.Parent)
         Assert.Equal({"P1 (Pipe)", "P2 (Pipe)", "P3 (Pipe)"}, FORMWorkspace.UndefinedObjectsForm1.LST_Pipes.Items.Cast(Of String)())
-        Assert.Equal({"J1", "J4"}, FORMWorkspace.UndefinedObjectsForm1.LST_Jcts.Items.Cast(Of String)())
+        Assert.Equal({"J1", "J3", "J4"}, FORMWorkspace.UndefinedObjectsForm1.LST_Jcts.Items.Cast(Of String)())
         ClickCommand(FORMMenus.tb_View_ListUndefined)
         Assert.False(FORMWorkspace.pnlUndefined.Visible)
     End Sub
