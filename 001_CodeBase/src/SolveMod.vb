@@ -2566,10 +2566,10 @@ Module SolveMod
                             .PStaticIn = PipeResults(pp).PStatic1
                             .TStaticIn = PipeResults(pp).TStatic1
                         End If
-                    Else
+                    ElseIf m < -0.0000000001 Then
                         MOut -= m
                         'static state at the start of the pipe leaving a two-node junction
-                        If m < -0.0000000001 And JctNodeOut(j) <> JctNodeIn(j) Then
+                        If JctNodeOut(j) <> JctNodeIn(j) Then
                             If PipeObj(pp).UpstreamJctIndex = j Then
                                 .PStaticOut = PipeResults(pp).PStatic1
                                 .TStaticOut = PipeResults(pp).TStatic1

@@ -454,6 +454,73 @@ Public Class OutputSummaryTests
         Assert.Equal("Open", State())
     End Sub
 
+    ' Valves held closed (issue 118 item 2): J1 (30 psia) feeds a pressure sustaining valve J2 set
+    ' at 31 psia static, whose inlet can't reach the set point, so it fails closed by its default
+    ' action; J3 (20 psia, its table to 25 psia at 4 s) lies under the 30 psia set pressure of the
+    ' relief valve J4 before J5 (14.7 psia). Both K 2 (a PSV's fully open K), air at 68 deg. F. No
+    ' flow passes either valve, so in the steady run and at each 0.5 s step of a time run to 4 s
+    ' each reads its closed state, its K (2, as the junction table gives a closed valve's K) and Cv
+    ' 0 (an open K 2 would read Cv sqrt(891 / 2) x 1.8^2 = 68.39).
+    <Fact>
+    Public Sub ClosedValvesReadClosedAtEachStep()
+        XTSEnabled = True
+        BuildLine({JunctionTypeEnum.PRESSURE_KNOWN, JunctionTypeEnum.CONTROL_VALVE, JunctionTypeEnum.PRESSURE_KNOWN, JunctionTypeEnum.RELIEF_VALVE, JunctionTypeEnum.PRESSURE_KNOWN}, {20, 20, 20, 20})
+        JctObj(JctIndexFromTag(1)).JPresKnown.Pressure = 30
+        JctObj(JctIndexFromTag(5)).JPresKnown.Pressure = 14.7
+        SetInWindow(Of ControlValveForm)(2, Sub(f)
+                                                f.OPT_ValveType_PSV.Checked = True
+                                                f.TXT_Control.Text = "31"
+                                                Change_ComboBox_ListIndex(f.CMB_ControlUnits, "psia", False, False, False)
+                                                f.OPT_Stagnation_Static.Checked = True
+                                                f.OPT_Loss_K.Checked = True
+                                                f.TXT_Loss.Text = "2"
+                                                f.BTN_OK.PerformClick()
+                                            End Sub)
+        SetInWindow(Of PressureJctForm)(3, Sub(f)
+                                               f.TXT_Pressure.Text = "20"
+                                               f.OPT_StartTransient_Time.Checked = True
+                                               For Each Cell As String() In {New String() {"1", "1", "0"}, New String() {"1", "2", "20"}, New String() {"2", "1", "4"}, New String() {"2", "2", "25"}}
+                                                   f.GRD_TransientData_FirstTransient.TextMatrix(CInt(Cell(0)), CInt(Cell(1))) = Cell(2)
+                                               Next
+                                               f.BTN_OK.PerformClick()
+                                           End Sub)
+        SetInWindow(Of ReliefValveForm)(4, Sub(f)
+                                               f.OPT_ValveType_Internal.Checked = True
+                                               f.OPT_Loss_KConstant.Checked = True
+                                               f.TXT_Loss.Text = "2"
+                                               f.TXT_Pressure.Text = "30"
+                                               Change_ComboBox_ListIndex(f.CMB_PressureUnits, "psia", False, False, False)
+                                               f.BTN_OK.PerformClick()
+                                           End Sub)
+        ModelDefined()
+        ' Mass flow, K, Cv and state of each valve row of a summary, as "tag: values".
+        Dim Read = Function(Index As OutputForm.summarygridEnum)
+                       Dim Grid As RENVEVIAGrid = FORMOutput.GRDLST_Summary(Index)
+                       Return Enumerable.Range(1, Grid.Rows - 1).Select(Function(r) JctObj(CInt(Grid.RowData(r))).Number & ": " & String.Join(" ", {"Mass Flow", "K", "Cv", "Valve State"}.Select(Function(h) Grid.TextMatrix(r, Enumerable.Range(1, Grid.Cols - 1).First(Function(c) Grid.TextMatrix(0, c).Split(CChar(vbCr))(0) = h))))).ToList()
+                   End Function
+        Dim Closed() As String = {"2: 0.0000 2.0000 0.0000 Failed Closed", "4: 0.0000 2.0000 0.0000 Closed"}
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.Equal(Closed, Read(OutputForm.summarygridEnum.summarygridValve))
+        Dialogs.Answer(Of TransientControlForm)(Sub(f)
+                                                    f.TXT_StartTime.Text = "0"
+                                                    f.TXT_StopTime.Text = "4"
+                                                    f.TXT_TimeStep.Text = "0.5"
+                                                    f.BTN_OK.PerformClick()
+                                                End Sub)
+        FORMMDI.MNU_AnalysisTime()
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.Empty(Dialogs.Messages)
+        ' The valve transient summary, J2's nine steps and then J4's.
+        Assert.Equal(Closed.SelectMany(Function(v) Enumerable.Repeat(v, 9)), Read(OutputForm.summarygridEnum.summarygridValveTrans))
+        For k As Integer = 0 To 8
+            FORMOutput.SLD_TimeStep.Value = k
+            Assert.Equal(Closed, Read(OutputForm.summarygridEnum.summarygridValve))
+        Next
+    End Sub
+
     ' The chain model's valve window opens the Design Alert Manager; a Valves alert there lists
     ' the valve J3 and the PRV J5. With J5 checked, Selected shows J5 alone, and All lists both
     ' again, J5 still checked.
