@@ -883,14 +883,19 @@ Namespace DevExpress.XtraEditors
             End Get
             Set(value As SplitCollapsePanel)
                 mCollapsePanel = value
+                Collapsed = mCollapsed
             End Set
         End Property
 
+        Private mCollapsed As Boolean
+
+        ''' <summary>Kept as set, so it also takes effect when CollapsePanel is set after it (as the designers do).</summary>
         Public Property Collapsed As Boolean
             Get
                 Return Panel1Collapsed OrElse Panel2Collapsed
             End Get
             Set(value As Boolean)
+                mCollapsed = value
                 Select Case mCollapsePanel
                     Case SplitCollapsePanel.Panel1
                         Panel1Collapsed = value

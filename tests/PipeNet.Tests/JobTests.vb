@@ -592,6 +592,90 @@ Public Class JobTests
         Assert.InRange(PipeResults(1).Mdot, HandMassFlow, HandMassFlow * 1.01)
     End Sub
 
+    ' The Sizing tab's Design Requirements page in the main window's 600 x 496 px tab: a minimum
+    ' mass flow of twice the hand flow typed into its requirements grid and given to P1 in its
+    ' application grid, each cell clicked where the tab shows it. Hand: laminar flow grows as D^4
+    ' (HandMassFlow's law), so P1 is sized to (256 mu R T L mdot / (gc pi (P1^2 - P2^2)))^(1/4) =
+    ' 0.05947 ft for mdot = 8.82E-4 lbm/s (Re = 4 mdot / (pi D mu) = 1553, laminar).
+    <Fact>
+    Public Sub SizingTabGridsShowInTheTabAndTakeATypedRequirement()
+        BuildTwoPressureModel()
+        PipeObj(1).ID = 0.1
+        ' Automatic sizing is a licensed module: the test starts behind its check.
+        FORMMDI.APS_ANS_SizingMode = aps_ans_sizingmodeEnum.aps_ans_sizingmodeNetwork
+        ReDim PipeSizeRange(1)
+        NumberOfProjectPipeSizeRanges = 1
+        With PipeSizeRange(1)
+            .Name = "Range"
+            .DiameterVariation = 1
+            .NumDiscreteSizes = 2
+            ReDim .DiscreteSizeList(2)
+            .DiscreteSizeList(1).TrueDiameter = 0.02
+            .DiscreteSizeList(2).TrueDiameter = 0.2
+        End With
+        PipeObj(1).OptimizeFlag = optlevelEnum.optlevelDiscrete
+        PipeObj(1).PipeSizeRangeName = "Range"
+        Dim Flags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        ' A click at the middle of a cell, which must be the grid's own spot in the tab: inside the
+        ' tab and, going down from it, under no other control.
+        Dim ClickCell = Sub(G As Control, R As Integer, C As Integer)
+                            Dim Cell As Drawing.Rectangle = CType(GetType(C1.Win.C1FlexGrid.C1FlexGridBase).GetMethod("CellRect", Flags).Invoke(G, {R, C}), Drawing.Rectangle)
+                            Dim Spot As Drawing.Point = G.PointToScreen(New Drawing.Point(Cell.X + Cell.Width \ 2, Cell.Y + Cell.Height \ 2))
+                            Assert.True(FORMSizingPanel.ClientRectangle.Contains(FORMSizingPanel.PointToClient(Spot)))
+                            Dim Hit As Control = FORMSizingPanel
+                            Do
+                                Dim At As Drawing.Point = Hit.PointToClient(Spot)
+                                Dim Inner As Control = Hit.Controls.Cast(Of Control).FirstOrDefault(Function(k) k.Visible AndAlso k.Bounds.Contains(At))
+                                If Inner Is Nothing Then Exit Do
+                                Hit = Inner
+                            Loop
+                            Assert.Same(G, Hit)
+                            Dim Mouse As New MouseEventArgs(MouseButtons.Left, 1, G.PointToClient(Spot).X, G.PointToClient(Spot).Y, 0)
+                            For Each Handler As String In {"OnMouseMove", "OnMouseDown", "OnMouseUp"}
+                                G.GetType().GetMethod(Handler, Flags).Invoke(G, {Mouse})
+                            Next
+                            G.GetType().GetMethod("OnClick", Flags).Invoke(G, {EventArgs.Empty})
+                        End Sub
+        Dim PageShown = Function() FORMSizingPanel.SplitContainerControl1.Panel1.Controls(0)
+        FORMMDI.SetActiveForm(FORMSizingPanel)
+        Application.DoEvents()
+        CType(PageShown(), SizingObjectiveUC).OPT_Obj_FlowVolume.Checked = True
+        For Page As Integer = 1 To 3
+            FORMSizingPanel.BTN_ButtonPanelRight.PerformClick()
+        Next
+        Dim Req As SizingDesignRequirementsUC = CType(PageShown(), SizingDesignRequirementsUC)
+        Dialogs.Answer(Of NameForm)(Sub(f)
+                                        f.TXT_Name.Text = "Flow"
+                                        f.BTN_OK.PerformClick()
+                                    End Sub)
+        Req.BTN_NewDR.PerformClick()
+        Dim Row As Integer = PipeConstraints.NumConstraintSets
+        Dim Grid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic = Req.GRD_DesignRequirements
+        For Each Pick As String() In {New String() {"2", "Mass Flow Rate"}, New String() {"4", "Minimum"}}
+            ClickCell(Grid, Row, CInt(Pick(0)))
+            Req.CMB_DesignReqEditor.SelectedItem = Pick(1)
+            GetType(ComboBox).GetMethod("OnDropDownClosed", Flags).Invoke(Req.CMB_DesignReqEditor, {EventArgs.Empty})
+            GetType(C1.Win.C1FlexGrid.C1FlexGridBase).GetMethod("FinishEdit", Flags).Invoke(Grid, {True})
+        Next
+        ' The value typed into the editor the click opens over the cell, then Enter.
+        ClickCell(Grid, Row, 5)
+        Assert.True(Grid.Editor.Visible)
+        Grid.Editor.Text = CStr(2 * HandMassFlow)
+        GetType(Control).GetMethod("OnKeyDown", Flags).Invoke(Grid.Editor, {New KeyEventArgs(Keys.Enter)})
+        Assert.Equal(CStr(2 * HandMassFlow), Grid.TextMatrix(Row, 5))
+        Req.OPT_DisplayDRApplication_All.PerformClick()
+        For r As Integer = 1 To Req.GRD_DesignReqApplication.Rows - 1
+            If CInt(Req.GRD_DesignReqApplication.RowData(r)) = 1 Then ClickCell(Req.GRD_DesignReqApplication, r, Row)
+        Next
+        FORMSizingPanel.BTN_ButtonPanelRight.PerformClick()
+        CType(PageShown(), SizingMethodUC).OPT_Optimize_Continuous.Checked = True
+        FORMMDI.MNU_AnalysisRun()
+        Assert.Empty(Dialogs.Messages)
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(PipeObj(1).IDFeet(diaChangeEnum.diaSolver), 0.05947 * 0.99, 0.05947 * 1.01)
+        Assert.InRange(PipeResults(1).Mdot, 2 * HandMassFlow, 2 * HandMassFlow * 1.01)
+    End Sub
+
     <Fact>
     Public Sub GoalSeekRaisesTheInletPressureUntilThePipeCarriesTheGoalFlow()
         BuildTwoPressureModel()
