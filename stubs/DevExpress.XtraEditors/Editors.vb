@@ -201,8 +201,8 @@ Namespace DevExpress.XtraEditors
         Friend Sub RebuildButtons()
             mButtonBar.Controls.Clear()
             For Each hb As ButtonPanel.IBaseButton In CustomHeaderButtons
-                Dim b As New Button With {.FlatStyle = FlatStyle.Flat, .AutoSize = True, .Margin = New Padding(1, 0, 1, 0), .Tag = hb}
-                b.FlatAppearance.BorderSize = 0
+                Dim b As New Button With {.FlatStyle = FlatStyle.Flat, .AutoSize = True, .AutoSizeMode = AutoSizeMode.GrowAndShrink, .Margin = New Padding(1, 0, 1, 0), .Tag = hb}
+                b.FlatAppearance.BorderSize = 1
                 If hb.Properties.Image IsNot Nothing Then
                     b.Image = hb.Properties.Image
                 Else
@@ -213,9 +213,24 @@ Namespace DevExpress.XtraEditors
                 mButtonBar.Controls.Add(b)
             Next
             If mButtonBar.Parent Is Nothing Then Controls.Add(mButtonBar)
-            mButtonBar.Anchor = AnchorStyles.Top Or AnchorStyles.Right
             mButtonBar.Location = New Point(Math.Max(0, Width - mButtonBar.PreferredSize.Width - 6), 0)
             mButtonBar.BringToFront()
+        End Sub
+
+        ''' <summary>The content starts under the header buttons, which stand in the caption line.</summary>
+        Public Overrides ReadOnly Property DisplayRectangle As Rectangle
+            Get
+                Dim r As Rectangle = MyBase.DisplayRectangle
+                If mButtonBar Is Nothing OrElse mButtonBar.Parent Is Nothing Then Return r
+                Dim top As Integer = Math.Max(r.Top, mButtonBar.PreferredSize.Height)
+                Return Rectangle.FromLTRB(r.Left, top, r.Right, Math.Max(top, r.Bottom))
+            End Get
+        End Property
+
+        ''' <summary>Keeps the header buttons at the caption line's right end.</summary>
+        Protected Overrides Sub OnResize(e As EventArgs)
+            MyBase.OnResize(e)
+            mButtonBar.Location = New Point(Math.Max(0, Width - mButtonBar.PreferredSize.Width - 6), 0)
         End Sub
 
         Protected Overrides Sub OnPaint(e As PaintEventArgs)
@@ -801,6 +816,13 @@ Namespace DevExpress.XtraEditors
             ShowCaption = False
         End Sub
 
+        ''' <summary>With no caption the content fills the panel.</summary>
+        Public Overrides ReadOnly Property DisplayRectangle As Rectangle
+            Get
+                Return If(ShowCaption, MyBase.DisplayRectangle, ClientRectangle)
+            End Get
+        End Property
+
         Public Property MinSize As Integer
             Get
                 Return If(mIsFirst, mOwner.Panel1MinSize, mOwner.Panel2MinSize)
@@ -824,6 +846,16 @@ Namespace DevExpress.XtraEditors
             MyBase.Panel1.Controls.Add(mPanel1)
             MyBase.Panel2.Controls.Add(mPanel2)
             Orientation = Orientation.Vertical
+            AddHandler mPanel1.ControlAdded, AddressOf GroupAdded
+            AddHandler mPanel2.ControlAdded, AddressOf GroupAdded
+        End Sub
+
+        ''' <summary>A click on a header button of a group in the collapsed panel restores the panel, after
+        ''' the group's own handlers (attached when the group was made) have run, as a click on the
+        ''' DevExpress splitter restores it.</summary>
+        Private Sub GroupAdded(sender As Object, e As ControlEventArgs)
+            If Not TypeOf e.Control Is GroupControl Then Return
+            AddHandler CType(e.Control, GroupControl).CustomButtonClick, Sub() If sender Is If(mCollapsePanel = SplitCollapsePanel.Panel1, mPanel1, mPanel2) Then Collapsed = False
         End Sub
 
         Public Shadows ReadOnly Property Panel1 As SplitGroupPanel
@@ -864,10 +896,15 @@ Namespace DevExpress.XtraEditors
         End Property
 
         Private Sub ApplyPosition()
-            If mPendingPosition < 0 Then Return
+            If mPendingPosition < 0 AndAlso Not Collapsed Then Return
             Dim size = If(Orientation = Orientation.Vertical, Width, Height)
             Dim most = size - SplitterWidth - Panel2MinSize
             If size <= 0 OrElse most < Panel1MinSize Then Return
+            ' A collapsed panel shows at its MinSize; a position set meanwhile is kept for its restore.
+            If Collapsed Then
+                SplitterDistance = If(mCollapsePanel = SplitCollapsePanel.Panel1, Panel1MinSize, most)
+                Return
+            End If
             SplitterDistance = Math.Max(Panel1MinSize, Math.Min(most, mPendingPosition))
             mPendingPosition = -1
         End Sub
@@ -883,25 +920,21 @@ Namespace DevExpress.XtraEditors
             End Get
             Set(value As SplitCollapsePanel)
                 mCollapsePanel = value
-                Collapsed = mCollapsed
+                ApplyPosition()
             End Set
         End Property
 
         Private mCollapsed As Boolean
 
-        ''' <summary>Kept as set, so it also takes effect when CollapsePanel is set after it (as the designers do).</summary>
+        ''' <summary>Kept as set, so it also takes effect when CollapsePanel is set after it (as the designers do).
+        ''' The collapsed panel shows at its MinSize.</summary>
         Public Property Collapsed As Boolean
             Get
-                Return Panel1Collapsed OrElse Panel2Collapsed
+                Return mCollapsed AndAlso mCollapsePanel <> SplitCollapsePanel.None
             End Get
             Set(value As Boolean)
                 mCollapsed = value
-                Select Case mCollapsePanel
-                    Case SplitCollapsePanel.Panel1
-                        Panel1Collapsed = value
-                    Case SplitCollapsePanel.Panel2
-                        Panel2Collapsed = value
-                End Select
+                ApplyPosition()
             End Set
         End Property
     End Class

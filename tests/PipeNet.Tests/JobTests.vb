@@ -521,7 +521,9 @@ Public Class JobTests
         SetOptControlStatus()
         Assert.False(FORMMDI.ModelReady)
         Dim Flags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        ' Each cell is scrolled into view first, as a user scrolls the grid to it.
         Dim ClickCell = Sub(G As Control, R As Integer, C As Integer)
+                            CType(G, C1.Win.C1FlexGrid.Classic.C1FlexGridClassic).ShowCell(R, C)
                             Dim Cell As Drawing.Rectangle = CType(GetType(C1.Win.C1FlexGrid.C1FlexGridBase).GetMethod("CellRect", Flags).Invoke(G, {R, C}), Drawing.Rectangle)
                             Dim Mouse As New MouseEventArgs(MouseButtons.Left, 1, Cell.X + 3, Cell.Y + 3, 0)
                             For Each Handler As String In {"OnMouseMove", "OnMouseDown", "OnMouseUp"}
@@ -674,6 +676,37 @@ Public Class JobTests
         Assert.True(SolverConverged, SolverMessage)
         Assert.InRange(PipeObj(1).IDFeet(diaChangeEnum.diaSolver), 0.05947 * 0.99, 0.05947 * 1.01)
         Assert.InRange(PipeResults(1).Mdot, 2 * HandMassFlow, 2 * HandMassFlow * 1.01)
+    End Sub
+
+    ' The Sizing tab's Description pane starts collapsed to its 30 px MinSize (designer), its chevron at
+    ' the header's right end. In the 600 x 496 px tab the split container is 421 px high, so the chevron
+    ' opens the pane at half of it (SplitterPosition CInt(210.5) = 210, pane 421 - 210 - 4 = 207 px)
+    ' with the Candidate Sets text in it, and a second click pushes it back down to 30 px.
+    <Fact>
+    Public Sub SizingDescriptionPaneOpensAndClosesByItsChevron()
+        FORMMDI.SetActiveForm(FORMSizingPanel)
+        Application.DoEvents()
+        For Page As Integer = 1 To 2
+            FORMSizingPanel.BTN_ButtonPanelRight.PerformClick()
+        Next
+        Dim Split As DevExpress.XtraEditors.SplitContainerControl = FORMSizingPanel.SplitContainerControl1
+        Dim Pane As DevExpress.XtraEditors.GroupControl = FORMSizingPanel.PNL_Description
+        Dim Chevron As Button = Find(Of Button)(Pane)
+        Dim Spot As Drawing.Point = Chevron.PointToScreen(New Drawing.Point(Chevron.Width \ 2, Chevron.Height \ 2))
+        Assert.True(Pane.RectangleToScreen(New Drawing.Rectangle(Pane.Width - 30, 0, 30, 20)).Contains(Spot))
+        Assert.Equal(30, Split.Panel2.Height)
+        Chevron.PerformClick()
+        Application.DoEvents()
+        Assert.Equal(210, Split.SplitterPosition)
+        Assert.Equal(207, Split.Panel2.Height)
+        Dim Label As DevExpress.XtraEditors.LabelControl = FORMSizingPanel.LBL_DescriptionTextHTML
+        Assert.StartsWith("A <b>Candidate Set</b> is a group of pipe sizes", Label.Text)
+        Assert.True(Label.Visible)
+        Assert.True(Label.Height >= 4 * Label.Font.Height)
+        Assert.True(FORMSizingPanel.RectangleToScreen(FORMSizingPanel.ClientRectangle).Contains(Label.RectangleToScreen(Label.ClientRectangle)))
+        Chevron.PerformClick()
+        Application.DoEvents()
+        Assert.Equal(30, Split.Panel2.Height)
     End Sub
 
     <Fact>
