@@ -454,6 +454,24 @@ Partial Friend Class CJctCommon
     End Sub
 
     ''' <summary>
+    ''' The event value lines of a junction type's property list (NumPropDefs lines of PropDefString
+    ''' and PropDefStatus, 1 defined and 0 undefined), as the types with events check them: for an
+    ''' event-started transient (AbsoluteTime 1, or 2 and up with a second event) whose event
+    ''' parameter type is 2 or less, a line an event, defined when its units are given. False when
+    ''' one is undefined.
+    ''' </summary>
+    Friend Shared Function EventValuesDefined(ByVal AbsoluteTime As Integer, ByVal EventParameter() As Integer, ByVal EventValueUnits() As String, ByRef NumPropDefs As Integer, ByRef PropDefString() As String, ByRef PropDefStatus() As Integer) As Boolean
+        EventValuesDefined = True
+        For i As Integer = 0 To 1
+            If AbsoluteTime < i + 1 OrElse PIPEMod.EventParameterType(EventParameter(i)) > 2 Then Continue For
+            NumPropDefs += 1
+            PropDefString(NumPropDefs) = If(i = 1, "Second Event Value", If(AbsoluteTime = 1, "Event Value", "First Event Value"))
+            PropDefStatus(NumPropDefs) = If(UnitsExist(EventValueUnits(i)), 1, 0)
+            If Not UnitsExist(EventValueUnits(i)) Then EventValuesDefined = False
+        Next
+    End Function
+
+    ''' <summary>
     ''' The junction types' GetPropertyDefinedString over their lists (NumPropDefs lines of
     ''' PropDefString and PropDefStatus, 1 defined and 0 undefined): PrevLineNumber -2 resets the
     ''' list to Size lines; another negative value counts the lines matching ReturnStatus (2 matches

@@ -650,19 +650,7 @@ Partial Friend Class CJctTank
         mvarPropDefStatus(mvarNumPropDefs) = If(UnitsExist(TemperatureUnits), 1, 0)
         If Not UnitsExist(TemperatureUnits) Then Result = False
 
-        ' As the other junction types with events: one event value, or the first and second.
-        If AbsoluteTime >= 1 And PIPEMod.EventParameterType(EventParameter(0)) <= 2 Then
-            mvarNumPropDefs = mvarNumPropDefs + 1
-            mvarPropDefString(mvarNumPropDefs) = If(AbsoluteTime = 1, "Event Value", "First Event Value")
-            mvarPropDefStatus(mvarNumPropDefs) = If(UnitsExist(EventValueUnits(0)), 1, 0)
-            If Not UnitsExist(EventValueUnits(0)) Then Result = False
-        End If
-        If AbsoluteTime >= 2 And PIPEMod.EventParameterType(EventParameter(1)) <= 2 Then
-            mvarNumPropDefs = mvarNumPropDefs + 1
-            mvarPropDefString(mvarNumPropDefs) = "Second Event Value"
-            mvarPropDefStatus(mvarNumPropDefs) = If(UnitsExist(EventValueUnits(1)), 1, 0)
-            If Not UnitsExist(EventValueUnits(1)) Then Result = False
-        End If
+        If Not CJctCommon.EventValuesDefined(AbsoluteTime, mvarEventParameter, mvarEventValueUnits, mvarNumPropDefs, mvarPropDefString, mvarPropDefStatus) Then Result = False
 
         JctPropertiesOK = Result
     End Function
