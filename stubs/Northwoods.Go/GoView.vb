@@ -480,9 +480,9 @@ Namespace Northwoods.Go
             Return mDocument.ComputeBounds()
         End Function
 
-        ''' <summary>Sets DocScale and DocPosition so that the whole document fits the view.</summary>
+        ''' <summary>Sets DocScale and DocPosition so that the whole document (its bounds) fits the view.</summary>
         Public Overridable Sub RescaleToFit()
-            Dim b As RectangleF = ComputeDocumentBounds()
+            Dim b As New RectangleF(DocumentTopLeft, DocumentSize)
             Dim sz As Size = DisplaySize
             If b.Width <= 0 OrElse b.Height <= 0 OrElse sz.Width <= 0 OrElse sz.Height <= 0 Then
                 DocPosition = b.Location

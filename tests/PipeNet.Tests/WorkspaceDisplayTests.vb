@@ -262,6 +262,30 @@ Public Class WorkspaceDisplayTests
         End With
     End Sub
 
+    ' Branches J1 at (96, 96) and J2 at (416, 316), J2 named "North header tee for boiler room"
+    ' and its name shown, then View, Fit to Window: the view fits the bounds Fit sets, the model's
+    ' widened by a tenth right and below from the origin (0, 0, 527.5, 369.6, scale 0.94), so J2's
+    ' label is drawn whole with a margin, no text in the view's right-most twentieth (it fitted
+    ' the objects' bounds, scale 1.239, and the name ran to the edge, "...for boiler r").
+    <Fact>
+    Public Sub FitToWindowShowsTheJunctionNameWhole()
+        DropBranch(New Drawing.PointF(96, 96))
+        DropBranch(New Drawing.PointF(416, 316))
+        Dialogs.Answer(Of BranchForm)(Sub(f)
+                                          f.CMB_Name.Text = "North header tee for boiler room"
+                                          f.CHK_DisplayName.Checked = True
+                                          f.BTN_OK.PerformClick()
+                                      End Sub)
+        Mouse(2, JctCentre(2), JctCentre(2))
+        WorkspaceScenarioTests.ClickCommand(FORMMenus.tb_View_ZoomFit)
+        Dim Box As Drawing.Rectangle = FORMWorkspace.DiagramWS.ConvertDocToView(JctObj(JctIndexFromTag(2)).GoJunction.RENVEVIALabel.Bounds)
+        Using Picture As Drawing.Bitmap = FORMWorkspace.DiagramWS.GetBitmap()
+            Dim Text As List(Of Integer) = (From x In Enumerable.Range(0, Picture.Width) From y In Enumerable.Range(Box.Top, Box.Height) Where Picture.GetPixel(x, y).GetBrightness() < 0.9 Select x).ToList()
+            Assert.NotEmpty(Text)
+            Assert.InRange(Text.Max(), Box.Left, Picture.Width * 19 \ 20)
+        End Using
+    End Sub
+
     ' The colour map layer's settings, as in FlowColorMap: Mass Flow Rate, lbm/min, 5 conditions. The
     ' bands run from P2's flow to P1's in fifths, blue, cyan, green, yellow, red (hues 240 to 0
     ' deg.), each shown in the Pipe Color column (they went to the hidden column 0); P1 is drawn
