@@ -651,8 +651,9 @@ Namespace DevExpress.XtraBars.Docking2010.Views.Tabbed
                     If Not Documents.Contains(d) Then Documents.Add(d)
                 Next
             Next
-            ' A group left empty goes.
+            ' A group left empty goes; the first too when the others hold every document.
             Dim Emptied = DocumentGroups.Skip(1).Where(Function(x) x.Items.Count = 0).ToList()
+            If DocumentGroups.Count > Emptied.Count + 1 AndAlso Documents.All(Function(x) DocumentGroups.Skip(1).Any(Function(o) o.Items.Contains(TryCast(x, Document)))) Then Emptied.Add(DocumentGroups(0))
             DocumentGroups.RemoveAll(Function(x) Emptied.Contains(x))
             For Each g In DocumentGroups
                 If g.Tabs Is Nothing Then
@@ -802,8 +803,12 @@ Namespace DevExpress.XtraBars.Docking2010.Views.Tabbed
                 d.Control.Parent = Nothing
                 If r.DisposeControl AndAlso Not r.KeepControl Then d.Control.Dispose()
             End If
+            ' A group left empty goes and the others share the area; the closed document's group, or
+            ' the first when it went, shows the document made active.
+            ShowDocuments()
             If mActive Is d Then
                 mActive = Nothing
+                If Tabs IsNot Nothing AndAlso Tabs.SelectedTab Is Nothing AndAlso DocumentGroups.Count > 0 Then Tabs = DocumentGroups(0).Tabs
                 If Tabs IsNot Nothing AndAlso Tabs.SelectedTab IsNot Nothing Then OnTabChanged(Tabs, EventArgs.Empty)
             End If
             RaiseEvent DocumentClosed(Me, New DocumentEventArgs(d))

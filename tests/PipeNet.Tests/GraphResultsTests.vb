@@ -638,23 +638,20 @@ Public Class GraphResultsTests
         Assert.True(FORMGraph.GRA_Data.Visible)
     End Sub
 
-    ' Pipe 1's profile kept in the graph list as PipeOne and that of pipes 2 and 3 as BothPipes (J3
-    ' at 500 ft: laminar isothermal air, Re 920, so p^2 falls evenly, sqrt((14.8^2 + 14.7^2) / 2) =
-    ' 14.75008 psia), PipeOne opened from the list in its own tab (the graph guide, which the list's
-    ' double-click reads, shown as on entering Graph Results), then the document tab's menu: Two Vertical Tab Groups, Two
-    ' Horizontal Tab Groups and Reset to Single Tab Group each leave every group's selected graph
-    ' shown (its chart visible, with every parent) and drawn with its values.
-    <Fact>
-    Public Sub TabGroupsShowTheirSelectedGraphs()
+    ' Profiles of the branch path kept in the graph list by name: PipeOne of pipe 1, BothPipes of
+    ' pipes 2 and 3, PipeThree of pipe 3; then those of Opened opened from the list, each in its
+    ' own tab (the graph guide, which the list's double-click reads, shown as on entering Graph
+    ' Results).
+    Private Shared Sub KeepProfiles(ByVal Kept As String(), ByVal ParamArray Opened As String())
         RunBranchPath()
         Dim Start As Date = Now
         While FormGraphGuide Is Nothing AndAlso Now < Start.AddSeconds(5)
             Application.DoEvents()
         End While
         ProfileOf()
-        For Each Name As String In {"PipeOne", "BothPipes"}
+        For Each Name As String In Kept
             For Row As Integer = 0 To 2
-                FORMGraphData.chklst_ProfilePipes.SetItemChecked(Row, (Row = 0) = (Name = "PipeOne"))
+                FORMGraphData.chklst_ProfilePipes.SetItemChecked(Row, If(Name = "PipeOne", Row = 0, If(Name = "BothPipes", Row > 0, Row = 2)))
             Next
             FORMGraphData.btn_Apply.PerformClick()
             Dialogs.Answer(Of NameForm)(Sub(f)
@@ -664,18 +661,67 @@ Public Class GraphResultsTests
             FORMMenus.tb_gr_Create.PerformClick()
         Next
         With FORMMDI.GraphList.lst_Current
-            .SelectedNode = .Nodes(0).Nodes(0)
-            GetType(TreeView).GetMethod("OnNodeMouseDoubleClick", Hidden).Invoke(FORMMDI.GraphList.lst_Current, {New TreeNodeMouseClickEventArgs(.SelectedNode, MouseButtons.Left, 2, 0, 0)})
+            For Each Name As String In Opened
+                .SelectedNode = .Nodes(0).Nodes.Cast(Of TreeNode)().Single(Function(n) n.Text = Name)
+                GetType(TreeView).GetMethod("OnNodeMouseDoubleClick", Hidden).Invoke(FORMMDI.GraphList.lst_Current, {New TreeNodeMouseClickEventArgs(.SelectedNode, MouseButtons.Left, 2, 0, 0)})
+            Next
         End With
-        Dim View As DevExpress.XtraBars.Docking2010.Views.Tabbed.TabbedView = FormGraphTabber.TabbedView1
+    End Sub
+
+    ' The menu a right-click on the tabs shows (the captions of its items), and the item Cmd clicked.
+    Private Shared Function TabMenu(ByVal Tabs As Control, Optional ByVal Cmd As String = "") As List(Of String)
         Dim Menu As DevExpress.Utils.Menu.DXPopupMenu = Nothing
-        AddHandler View.PopupMenuShowing, Sub(s, e) Menu = CType(e.Menu, DevExpress.Utils.Menu.DXPopupMenu)
+        Dim Showing As DevExpress.XtraBars.Docking2010.Views.PopupMenuShowingEventHandler = Sub(s, e) Menu = e.Menu
+        AddHandler FormGraphTabber.TabbedView1.PopupMenuShowing, Showing
+        GetType(Control).GetMethod("OnMouseUp", Hidden).Invoke(Tabs, {New MouseEventArgs(MouseButtons.Right, 1, 20, 10, 0)})
+        RemoveHandler FormGraphTabber.TabbedView1.PopupMenuShowing, Showing
+        Dim Items As List(Of DevExpress.Utils.Menu.DXMenuItem) = Menu.Items.Cast(Of DevExpress.Utils.Menu.DXMenuItem)().ToList()
+        If Cmd <> "" Then Items.Single(Function(i) i.Caption = Cmd).GenerateClickEvent()
+        Return Items.Select(Function(i) i.Caption).ToList()
+    End Function
+
+    Private Shared Function Drawn(ByVal Chart As DevExpress.XtraCharts.ChartControl) As String
+        Return String.Join(" ", Points(Chart.Series(0)).Select(Function(p) Math.Round(p.Values(0), 5)))
+    End Function
+
+    ' Pipe 1's profile kept in the graph list as PipeOne and that of pipes 2 and 3 as BothPipes (J3
+    ' at 500 ft: laminar isothermal air, Re 920, so p^2 falls evenly, sqrt((14.8^2 + 14.7^2) / 2) =
+    ' 14.75008 psia), PipeOne opened from the list in its own tab, then the document tab's menu:
+    ' Two Vertical Tab Groups, Two Horizontal Tab Groups and Reset to Single Tab Group each leave
+    ' every group's selected graph shown (its chart visible, with every parent) and drawn with its values.
+    <Fact>
+    Public Sub TabGroupsShowTheirSelectedGraphs()
+        KeepProfiles({"PipeOne", "BothPipes"}, "PipeOne")
+        Dim View As DevExpress.XtraBars.Docking2010.Views.Tabbed.TabbedView = FormGraphTabber.TabbedView1
         For Each Cmd As String In {"Two Vertical Tab Groups", "Two Horizontal Tab Groups", "Reset to Single Tab Group"}
-            GetType(Control).GetMethod("OnMouseUp", Hidden).Invoke(FORMGraph.docTabMain.Control.Parent.Parent, {New MouseEventArgs(MouseButtons.Right, 1, 20, 10, 0)})
-            Menu.Items.Cast(Of DevExpress.Utils.Menu.DXMenuItem)().Single(Function(i) i.Caption = Cmd).GenerateClickEvent()
+            TabMenu(FORMGraph.docTabMain.Control.Parent.Parent, Cmd)
             Dim Shown As List(Of DevExpress.XtraCharts.ChartControl) = View.Documents.Where(Function(d) CType(d.Control.Parent.Parent, TabControl).SelectedTab Is d.Control.Parent).Select(Function(d) CType(d.Control, GraphTilerUC).ActiveGraph.GRA_Data).ToList()
             Assert.All(Shown, Sub(c) Assert.True(c.Visible, Cmd))
-            Assert.Equal(If(Cmd.StartsWith("Two"), {"14.8 14.75008 14.75008 14.7", "14.8 14.7"}, {"14.8 14.7"}), Shown.Select(Function(c) String.Join(" ", Points(c.Series(0)).Select(Function(p) Math.Round(p.Values(0), 5)))))
+            Assert.Equal(If(Cmd.StartsWith("Two"), {"14.8 14.75008 14.75008 14.7", "14.8 14.7"}, {"14.8 14.7"}), Shown.Select(AddressOf Drawn))
         Next
+    End Sub
+
+    ' PipeOne, BothPipes and PipeThree kept, PipeOne and BothPipes opened in tabs beside
+    ' PipeThree's, PipeThree picked in the graph list, then the tab menu's Two Horizontal Tab Groups
+    ' (PipeThree alone on the right, PipeOne shown on the left) and Close Active Tab: the left
+    ' group fills the area with PipeOne and BothPipes, PipeOne active, shown and drawn (J1 14.8 to
+    ' J2 14.7 psia), the graph window and the list's pick following it, and its tab menu offers
+    ' Reset to Single Tab Group.
+    <Fact>
+    Public Sub ClosingTheLastGraphOfATabGroupLeavesTheOtherGroup()
+        KeepProfiles({"PipeOne", "BothPipes", "PipeThree"}, "PipeOne", "BothPipes")
+        Dim View As DevExpress.XtraBars.Docking2010.Views.Tabbed.TabbedView = FormGraphTabber.TabbedView1
+        FORMMDI.GraphList.lst_Current.SelectedNode = FORMMDI.GraphList.lst_Current.Nodes(0).Nodes.Cast(Of TreeNode)().Single(Function(n) n.Text = "PipeThree")
+        TabMenu(FORMGraph.docTabMain.Control.Parent.Parent, "Two Horizontal Tab Groups")
+        TabMenu(FORMGraph.docTabMain.Control.Parent.Parent, "Close Active Tab")
+        Dim Tabs As TabControl = CType(View.Documents(0).Control.Parent.Parent, TabControl)
+        Assert.Equal({"PipeOne", "BothPipes"}, View.Documents.Select(Function(d) CType(d.Control, GraphTilerUC).ActiveGraph.GraphGraphset.Name))
+        Assert.Equal(Tabs.Parent.ClientRectangle, Tabs.Bounds)
+        Assert.Same(View.ActiveDocument, FORMGraph.docTabMain)
+        Assert.Equal("PipeOne", FORMGraph.GraphGraphset.Name)
+        Assert.Equal("PipeOne", FORMMDI.GraphList.lst_Current.SelectedNode.Text)
+        Assert.True(FORMGraph.GRA_Data.Visible)
+        Assert.Equal("14.8 14.7", Drawn(FORMGraph.GRA_Data))
+        Assert.Contains("Reset to Single Tab Group", TabMenu(Tabs))
     End Sub
 End Class
