@@ -584,6 +584,8 @@ Friend Class OptimizationControlForm
                 If GetOption(FRM_Optimize, -1) >= 1 Then
                     EnableControlsInContainer(Me, FRM_SystemLife, True, False, True)
                     EnableControlsInContainer(Me, FRM_EnergyCost, True, False, True)
+                    ' The database source keeps the manual energy cost fields disabled.
+                    If OPT_EnergyCostSource_CostDatabases.Checked Then Call OPT_EnergyCostSource_CostDatabases_CheckedChanged(OPT_EnergyCostSource_CostDatabases, New System.EventArgs())
                 End If
                 SetMaxInitialCostFields()
 

@@ -98,8 +98,6 @@ Partial Friend Class OrificeForm
 		If EXE_Mode Then On Error Resume Next
 		
 		EnableControlsInContainer((Me), FRM_ExitOrifice, CHK_ExitOrifice.CheckState = CheckState.Checked, False, True)
-		'and its entries (the exit pressure and temperature and their units lists)
-		EnableControlsInContainer((Me), FRM_ExitOrifice, CHK_ExitOrifice.CheckState = CheckState.Checked, False, False)
 		
 		'CHK_ExitOrifice.Value = 1 = Downstream Pipe Information is ON
 		If CHK_ExitOrifice.CheckState = CheckState.Checked Then

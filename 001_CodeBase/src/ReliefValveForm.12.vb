@@ -198,7 +198,8 @@ Partial Friend Class ReliefValveForm
 
             PIC_PressureIllustration.Image = IMG_PressureIllustrations.Images(CInt(PressureIllustrations.PressurePressureRemote))
         Else
-            CommonControls.EnableControlsInContainer(Me, FRM_OpeningType, True, False, True)
+            ' Only the General profile offers every opening type; the others keep their own.
+            If LST_Profiles.AFTListSelectedValue = rvPresetProfilesEnum.rvPresetProfilesGeneral Then CommonControls.EnableControlsInContainer(Me, FRM_OpeningType, True, False, True)
             CommonControls.EnableControlsInContainer(Me, FRM_RemoteSensing, False, False, True)
             OPT_RemoteInlet.Checked = False
             OPT_RemoteOutlet.Checked = False

@@ -112,8 +112,8 @@ DoReturn:
     End Function
 
     ' ClearContents also empties the text boxes and clears the check boxes inside the container.
-    ' IncludeContainer False leaves the container itself as it is and sets the controls inside it
-    ' instead.
+    ' The controls placed in the container are set to ActionFlag (those of a group inside it follow
+    ' that group); IncludeContainer False leaves the container itself as it is.
     Friend Sub EnableControlsInContainer(ByVal SourceForm As Form, ByVal SourceContainer As Control, ByVal ActionFlag As Boolean, Optional ByVal ClearContents As Boolean = False, Optional ByVal IncludeContainer As Boolean = True)
 
         '   *
@@ -128,42 +128,11 @@ DoReturn:
 
         On Error Resume Next
 
-        Dim i As Integer
-        Dim ControlName As String
-        Dim ControlEnabled As Boolean
-
         If ClearContents Then ClearContainerContents(SourceContainer)
-        If Not IncludeContainer Then
-            For Each Child As Control In SourceContainer.Controls
-                Child.Enabled = ActionFlag
-            Next
-            Exit Sub
-        End If
-
-        'Work on all the objects on this form
-        For i = 0 To SourceForm.Controls.Count - 1
-            Err().Number = 0
-            ControlName = SourceForm.Controls.Item(i).Name
-            If Err().Number = 0 Then
-                If SourceForm.Controls.Item(i).Name = SourceContainer.Name Then
-
-                    'Set the state (Enable or disable) for this container
-                    ControlEnabled = False
-                    If SourceForm.Controls.Item(i).Enabled <> ActionFlag Then
-                        SourceForm.Controls.Item(i).Enabled = ActionFlag
-                        ControlEnabled = True
-                    End If
-
-                    If TypeOf SourceForm.Controls(i) Is CheckBox Then
-                        CType(SourceForm.Controls(i), CheckBox).Checked = False
-                    ElseIf TypeOf SourceForm.Controls(i) Is TextBox Then
-                        SourceForm.Controls.Item(i).Text = ""
-                    ElseIf TypeOf SourceForm.Controls(i) Is GroupBox Then
-                        EnableControlsInContainer(SourceForm, SourceForm.Controls.Item(i), ActionFlag)
-                    End If
-                End If
-            End If
-        Next i
+        For Each Child As Control In SourceContainer.Controls
+            Child.Enabled = ActionFlag
+        Next
+        If Not IncludeContainer Then Exit Sub
 
         'Set the state for the container also.
         SourceContainer.Enabled = ActionFlag

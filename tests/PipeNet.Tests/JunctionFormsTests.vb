@@ -871,4 +871,48 @@ Public Class JunctionFormsTests
         Assert.InRange(PipeResults(1).Mdot, 0.177292 * 0.999, 0.177292 * 1.001)
     End Sub
 
+    ' The valve window (SolverTests.BuildJunctionModel's J2) set to Handbook Data and back to User
+    ' Specified offers Cv, Kv and the resistance curve again (only K could be picked); Kv 16 picked
+    ' runs. Hand (SolverTests' isothermal law, K at the inlet density): Cv = 16 x 4.40287 /
+    ' 14.5038^0.5 = 18.4976, K = 891 x 1.2^4 / Cv^2 = 5.39974, 0.107491 lbm/s.
+    <Fact>
+    Public Sub ValveGivenKvAfterHandbookDataRunsWithItsK()
+        Dim j As Integer = SolverTests.BuildJunctionModel(JunctionTypeEnum.VALVE, 1)
+        Dim Offered As Boolean() = Nothing
+        SolverTests.SetInWindow(Of ValveForm)(j, Sub(f)
+                                                     f.OPT_ValveSource_Handbook.PerformClick()
+                                                     f.OPT_ValveSource_User.PerformClick()
+                                                     Offered = {f.OPT_Loss_CvConstant.Enabled, f.OPT_Loss_KvConstant.Enabled, f.OPT_Loss_ResistanceCurve.Enabled}
+                                                     f.OPT_Loss_KvConstant.PerformClick()
+                                                     f.TXT_Loss.Text = "16"
+                                                     f.BTN_OK.PerformClick()
+                                                 End Sub)
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.Equal({True, True, True}, Offered)
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(PipeResults(1).Mdot, 0.107491 * 0.999, 0.107491 * 1.001)
+    End Sub
+
+    ' Tools, User Options, Workspace Grid: with Use Grid and Show Grid ticked the grid line style
+    ' can be picked (it stayed greyed); Dot, OK, is the workspace's grid line style (2).
+    <Fact>
+    Public Sub GridLineStyleIsPickedOnceShowGridIsTicked()
+        Dim Offered As Boolean
+        Dialogs.Answer(Of UserOptionsForm)(Sub(f)
+                                                f.TVW_Options.SelectedNode = f.TVW_Options.Nodes.Find("WorkspaceGridKey", True)(0)
+                                                With f.PNL_UserOptionControlFrame.Controls.OfType(Of OptionsWkspGrid)().First()
+                                                    .CHK_UseGrid.Checked = True
+                                                    .CHK_ShowGrid.Checked = True
+                                                    Offered = .CMB_GridStyle.Enabled
+                                                    .CMB_GridStyle.SelectedIndex = .CMB_GridStyle.AFTListGetIndex(2)
+                                                End With
+                                                f.BTN_OK.PerformClick()
+                                            End Sub)
+        WorkspaceScenarioTests.ClickCommand(FORMMenus.tb_Tools_Options)
+
+        Assert.True(Offered)
+        Assert.Equal(2, WorkspacePref.GridLineStyle)
+    End Sub
+
 End Class
