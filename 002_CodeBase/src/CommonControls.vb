@@ -113,7 +113,8 @@ DoReturn:
 
     ' ClearContents also empties the text boxes and clears the check boxes inside the container.
     ' The controls placed in the container are set to ActionFlag (those of a group inside it follow
-    ' that group); IncludeContainer False leaves the container itself as it is.
+    ' that group); IncludeContainer False leaves the container itself as it is when they are
+    ' disabled (controls enabled are enabled with their container, or none could be used).
     Friend Sub EnableControlsInContainer(ByVal SourceForm As Form, ByVal SourceContainer As Control, ByVal ActionFlag As Boolean, Optional ByVal ClearContents As Boolean = False, Optional ByVal IncludeContainer As Boolean = True)
 
         '   *
@@ -132,7 +133,7 @@ DoReturn:
         For Each Child As Control In SourceContainer.Controls
             Child.Enabled = ActionFlag
         Next
-        If Not IncludeContainer Then Exit Sub
+        If Not IncludeContainer And Not ActionFlag Then Exit Sub
 
         'Set the state for the container also.
         SourceContainer.Enabled = ActionFlag

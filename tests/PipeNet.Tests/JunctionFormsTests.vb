@@ -872,9 +872,10 @@ Public Class JunctionFormsTests
     End Sub
 
     ' The valve window (SolverTests.BuildJunctionModel's J2) set to Handbook Data and back to User
-    ' Specified offers Cv, Kv and the resistance curve again (only K could be picked); Kv 16 picked
-    ' runs. Hand (SolverTests' isothermal law, K at the inlet density): Cv = 16 x 4.40287 /
-    ' 14.5038^0.5 = 18.4976, K = 891 x 1.2^4 / Cv^2 = 5.39974, 0.107491 lbm/s.
+    ' Specified offers Cv, Kv and the resistance curve again (only K could be picked), and its start
+    ' transient options again after the curve was picked; Kv 16 picked runs. Hand (SolverTests'
+    ' isothermal law, K at the inlet density): Cv = 16 x 4.40287 / 14.5038^0.5 = 18.4976,
+    ' K = 891 x 1.2^4 / Cv^2 = 5.39974, 0.107491 lbm/s.
     <Fact>
     Public Sub ValveGivenKvAfterHandbookDataRunsWithItsK()
         Dim j As Integer = SolverTests.BuildJunctionModel(JunctionTypeEnum.VALVE, 1)
@@ -882,14 +883,16 @@ Public Class JunctionFormsTests
         SolverTests.SetInWindow(Of ValveForm)(j, Sub(f)
                                                      f.OPT_ValveSource_Handbook.PerformClick()
                                                      f.OPT_ValveSource_User.PerformClick()
-                                                     Offered = {f.OPT_Loss_CvConstant.Enabled, f.OPT_Loss_KvConstant.Enabled, f.OPT_Loss_ResistanceCurve.Enabled}
+                                                     Offered = {f.OPT_Loss_CvConstant.Enabled, f.OPT_Loss_KvConstant.Enabled, f.OPT_Loss_ResistanceCurve.Enabled, False}
+                                                     f.OPT_Loss_ResistanceCurve.PerformClick()
                                                      f.OPT_Loss_KvConstant.PerformClick()
+                                                     Offered(3) = f.OPT_StartTransient_Single.Enabled
                                                      f.TXT_Loss.Text = "16"
                                                      f.BTN_OK.PerformClick()
                                                  End Sub)
         FORMMDI.MNU_AnalysisRun()
 
-        Assert.Equal({True, True, True}, Offered)
+        Assert.Equal({True, True, True, True}, Offered)
         Assert.True(SolverConverged, SolverMessage)
         Assert.InRange(PipeResults(1).Mdot, 0.107491 * 0.999, 0.107491 * 1.001)
     End Sub
