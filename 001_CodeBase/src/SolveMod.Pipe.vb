@@ -133,8 +133,8 @@ Partial Module SolveMod
     Private Function PipeState(ByVal p As Integer, ByVal Mdot As Double, ByVal P0In As Double, ByVal T0In As Double, ByVal Reverse As Boolean, ByRef S As PipeStateInfo, Optional ByVal WithLayers As Boolean = False) As Boolean
         Dim C As MarchStepInfo
         Dim D, A, L, K, X, XLim, SegLen, MSize, M2, M2Lim, M2To, T0, Pst, H, N0, NT, Den, Psi, F1, Lo, Hi As Double
-        Dim X1, M21, T01, XA, M2A, T0A, XH, M2H, T0H, HSub As Double
-        Dim Ok, OkHalf As Boolean
+        Dim X1, M21, T01, XA, M2A, T0A, XH, M2H, T0H, HSub, Mom As Double
+        Dim Ok, OkHalf, Relaxed As Boolean
 
         S = New PipeStateInfo
         With PipeObj(p)
@@ -203,8 +203,32 @@ Partial Module SolveMod
                     Call PipeHeat(p, Mdot, T0, H, Pst, PipeFf(p, Mdot, H, Pst), C, S, 0, False)
                 End If
                 'a step with heat transfer to the ambient spans at most a quarter of the length that
-                'brings the gas 1 - 1/e of the way to the ambient's temperature, mdot cp / UA
-                If C.UA > 0 Then XLim = Math.Min(XLim, X + C.MCp / C.UA / 4)
+                'brings the gas 1 - 1/e of the way to the ambient's temperature, mdot cp / UA; where
+                'that is under 1E-3 of the pipe (a flow near none) the steps take no heat: the first
+                'spans that length at the gas's temperature, and the next begin where the exact
+                'solution ends, T0 = TAmb + QConst / UA (its distance from it falls as exp(-UA x /
+                '(mdot cp)), whose mean is that length), at the momentum P (1 + k M^2) the gas had
+                '(Rayleigh flow)
+                If C.UA > 0 AndAlso C.MCp < 0.001 * C.UA * L Then
+                    If Relaxed Then
+                        Try
+                            Mom = MarchP(C, M2, T0) * (1 + C.Gamma * M2)
+                            T0 = C.TAmb + C.QConst / C.UA
+                            For i As Integer = 1 To 20
+                                M2 = M2 * (MarchP(C, M2, T0) * (1 + C.Gamma * M2) / Mom) ^ 2
+                            Next i
+                        Catch ex As ApplicationException When C.Real
+                            'past the real gas's properties (as the steam tables'), as a march step that reaches them
+                            Return False
+                        End Try
+                    Else
+                        XLim = Math.Min(XLim, X + C.MCp / C.UA)
+                    End If
+                    Relaxed = True
+                    C.UA = 0 : C.QConst = 0
+                ElseIf C.UA > 0 Then
+                    XLim = Math.Min(XLim, X + C.MCp / C.UA / 4)
+                End If
                 Call MarchSlopes(C, X, M2, T0, N0, NT, Den)
                 If Den <= 0 Then Return False
                 H = XLim - X
@@ -269,7 +293,7 @@ Partial Module SolveMod
         S.P0Out = Pst * Psi ^ (C.Gamma / (C.Gamma - 1))
         If C.Real Then S.T0Out = EnthalpyT(S.P0Out, FluidEnthalpy(Pst, S.TOut) + C.Gamma * GasRz(Pst, S.TOut) * S.TOut * M2 / (2 * FT_LBF_PER_BTU), S.T0Out)
         'the heat into the gas, the rise of its stagnation enthalpy; none where the march takes none (adiabatic), whatever its residue
-        S.Q = If(C.Iso OrElse C.UA <> 0 OrElse C.QConst <> 0, Mdot * (FluidEnthalpy(S.P0Out, S.T0Out) - FluidEnthalpy(P0In, T0In)), 0)
+        S.Q = If(C.Iso OrElse Relaxed OrElse C.UA <> 0 OrElse C.QConst <> 0, Mdot * (FluidEnthalpy(S.P0Out, S.T0Out) - FluidEnthalpy(P0In, T0In)), 0)
         If WithLayers And PipeMethod <= 5 Then Call PipeHeat(p, Mdot, S.T0Out, S.TOut, S.POut, PipeFf(p, Mdot, S.TOut, S.POut), C, S, 2, True)
         Return True
     End Function

@@ -1405,4 +1405,80 @@ Public Class SolverTests
         Next r
     End Sub
 
+    ' Two lines side by side, each from 40 psia at 80 deg. F (539.67 R) through 200 ft of 1.2 in
+    ' (smooth, A = 0.0078540 ft2) to an assigned flow of 0.05 lbm/s out: pipe 1 convective to 40
+    ' deg. F (499.67 R) through an interior film of 10 Btu/hr-ft2-R, a wall of k 26 Btu/hr-ft-R and
+    ' 0.15 in and an exterior film of 0.5, per ft 1/(10 pi 0.1) + ln(1.5/1.2)/(2 pi 26) + 1/(0.5 pi
+    ' 0.125) = 5.41263 hr-ft-R/Btu, so T0 out = 499.67 + 40 exp(-200/(3600 x 5.41263 x 0.05 cp)) =
+    ' 516.674 R (cp 0.23997); pipe 2 a constant heat flux of -20 Btu/hr-ft2, T0 out = 539.67 - 20 pi
+    ' 0.1 x 200/(3600 x 0.05 cp) = 510.577 R. Hand: the march of M^2 (Shapiro's coefficients) with
+    ' friction by Colebrook at each point's Re (51350 at the inlet, Sutherland's viscosity) and that
+    ' heat, by RK4 in 20000 steps: P0 out 39.1078 and 39.1110 psia. Each march method ends with
+    ' each line's own values.
+    <Fact>
+    Public Sub ConvectiveAndHeatFluxLinesToAssignedFlowsSolveInEachMarch()
+        Dim Api As New AFTAPI.AFTAPIService
+        For Line As Integer = 0 To 1
+            Assert.Equal("", Api.AFTAPIAddJctByCoords(JunctionTypeEnum.PRESSURE_KNOWN, 1 + 2 * Line, 100, 100 + 200 * Line))
+            Assert.Equal("", Api.AFTAPIAddJctByCoords(JunctionTypeEnum.FLOW_KNOWN, 2 + 2 * Line, 300, 100 + 200 * Line))
+            Assert.Equal("", Api.AFTAPIAddPipe(1 + Line, 1 + 2 * Line, 2 + 2 * Line))
+        Next Line
+        AutoConnectAll(False)
+        For Line As Integer = 0 To 1
+            With JctObj(JctIndexFromTag(1 + 2 * Line))
+                .JPresKnown.Pressure = 40 : .JPresKnown.PressureUnits = "psia"
+                .JPresKnown.Temperature = 80 : .JPresKnown.TemperatureUnits = "deg. F"
+                .IsJctDefined(False, False)
+            End With
+            With PipeObj(PipeIndexFromTag(1 + Line))
+                .LengthUnits = "feet" : .AddLengthSegment(200) : .IDUnits = "inches" : .ID = 1.2 : .IsPipeDefined(True)
+            End With
+        Next Line
+        ReDim SystemData.ProjectFluid(1)
+        SystemData.ProjectFluid(1) = New CFluid With {.FluidName = "air"}
+        SystemData.NumberOfProjectFluids = 1
+        SetModelStatus(False, True, False)
+        For Line As Integer = 0 To 1
+            SetInWindow(Of FlowJctForm)(JctIndexFromTag(2 + 2 * Line), Sub(f)
+                                                                          f.OPT_Location_Outflow.Checked = True
+                                                                          f.TXT_Flow.Text = "0.05"
+                                                                          Change_ComboBox_ListIndex(f.CMB_FlowUnits, "lbm/sec", False, False, False)
+                                                                          f.CMB_Fluid.SelectedIndex = 0
+                                                                          f.BTN_OK.PerformClick()
+                                                                      End Sub)
+            Dim Convective As Boolean = Line = 0
+            Dialogs.Answer(Of PipeForm)(Sub(f)
+                                            If Convective Then
+                                                SetConvectiveGrid(f, {"10", "26", "0.15", "", "", "0.5"}, "40")
+                                            Else
+                                                f.CMB_HeatTransferModel.SelectedIndex = f.CMB_HeatTransferModel.AFTListGetIndex(3)
+                                                f.TXT_TAmb.Text = "-20"
+                                                Assert.True(Change_ComboBox_ListIndex(f.CMB_TAmbUnits, "Btu/hr-ft2", False, False, False))
+                                                f.BTN_OK.PerformClick()
+                                            End If
+                                        End Sub)
+            FORMWorkspace.WorkspacePipeIndex = PipeIndexFromTag(1 + Line)
+            OpenSpecWindow()
+        Next Line
+        Assert.Empty(Dialogs.Messages)
+
+        For Each Pick As Func(Of SolutionControlForm, RadioButton) In {Function(f As SolutionControlForm) f.OPT_SolutionMethod_LengthMachLimits, Function(f As SolutionControlForm) f.OPT_SolutionMethod_LengthMarch, Function(f As SolutionControlForm) f.OPT_SolutionMethod_MachMarch}
+            SetSolutionControl(Sub(f)
+                                   Pick(f).Checked = True
+                                   f.BTN_OK.PerformClick()
+                               End Sub, SolverConverged)
+            FORMMDI.MNU_AnalysisRun()
+
+            Assert.True(SolverConverged, SolverMessage)
+            With PipeResults(PipeIndexFromTag(1))
+                Assert.InRange(.PStag2, 39.1078 - 0.0002, 39.1078 + 0.0002)
+                Assert.InRange(.TStag2, 516.674 - 0.002, 516.674 + 0.002)
+            End With
+            With PipeResults(PipeIndexFromTag(2))
+                Assert.InRange(.PStag2, 39.111 - 0.0002, 39.111 + 0.0002)
+                Assert.InRange(.TStag2, 510.577 - 0.002, 510.577 + 0.002)
+            End With
+        Next Pick
+    End Sub
+
 End Class
