@@ -6,13 +6,15 @@ Partial Friend Class CPipe
     ''' <summary>
     ''' Follows a change of the inside diameter or its units: the diameter in feet is taken from
     ''' the user's value when its units are known, and the flow area and solver copies are
-    ''' recalculated from it (CalcPipeArea does nothing while the pipe is loading).
+    ''' recalculated from it (CalcPipeArea does nothing while the pipe is loading), and a relative
+    ''' roughness with it.
     ''' </summary>
     Private Sub IDChange()
         If EXE_Mode Then On Error Resume Next
 
         If UnitsExist(mvarIDUnits) Then mvarIDFeet = mvarID * Convert_To_Feet(mvarIDUnits)
         CalcPipeArea(diaChangeEnum.diaInput, True)
+        RoughnessChange()
     End Sub
 
     ''' <summary>

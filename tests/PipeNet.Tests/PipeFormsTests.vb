@@ -413,6 +413,43 @@ Public Class PipeFormsTests
         Assert.InRange(PipeResults(1).Mdot, 0.14003 * 0.999, 0.14003 * 1.001)
     End Sub
 
+    ' A relative roughness of 0.0004 typed in the pipe window with the diameter box left empty, the
+    ' diameter, 0.075 ft, given afterwards in the window (the roughness kept). Analysis, Run, J1 28
+    ' -> J2 21 psia, 110 ft, air at 55 deg. F, isothermal (hand, as SolverTests', with eps = 0.0004
+    ' x 0.075 ft and mu 1.1951E-5 lbm/ft-s): mdot = 0.074177 lbm/s (Re 105370, f 0.01976; smooth
+    ' 0.078541).
+    <Fact>
+    Public Sub RelativeRoughnessFollowsADiameterGivenLater()
+        BuildTwoPressureModel(28, 55, 110)
+        JctObj(JctIndexFromTag(2)).JPresKnown.Pressure = 21
+        Dim Shown As String = ""
+        Dialogs.Answer(Of PipeForm)(
+            Sub(frm)
+                frm.CMB_FrictionType.SelectedIndex = frm.CMB_FrictionType.AFTListGetIndex(1)
+                frm.TXT_Friction.Text = "0.0004"
+                frm.TXT_InnerDiameter.Text = ""
+                frm.BTN_OK.PerformClick()
+            End Sub)
+        Dialogs.Answer(Of PipeForm)(
+            Sub(frm)
+                Shown = frm.CMB_FrictionType.Text & " " & frm.TXT_Friction.Text
+                frm.TXT_InnerDiameter.Text = "0.075"
+                frm.BTN_OK.PerformClick()
+            End Sub)
+        FORMWorkspace.WorkspacePipeIndex = 1
+        OpenSpecWindow()
+        Assert.False(PipeObj(1).IsPipeDefined(False))
+        FORMWorkspace.WorkspacePipeIndex = 1
+        OpenSpecWindow()
+        Assert.Empty(Dialogs.Messages)
+        Assert.Equal("Relative Roughness 0.0004", Shown)
+
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(PipeResults(1).Mdot, 0.074177 * 0.999, 0.074177 * 1.001)
+    End Sub
+
     ' System Properties lists the standard fluids of the shipped internal database, and the one
     ' picked and added becomes the project fluid with its database record (methane, molecular
     ' weight 16.043).
