@@ -529,7 +529,7 @@ Namespace DevExpress.XtraBars.Docking2010.Views.Tabbed
             Return mView.MoveDoc(document, position)
         End Function
 
-        ''' <summary>Moves the document to a new group after the others, the groups laid out as orientation says.</summary>
+        ''' <summary>Moves the document to a new group after the others, the groups laid out as orientation says, and activates it.</summary>
         Public Function CreateNewDocumentGroup(document As BaseDocument, orientation As Orientation) As Boolean
             mView.Orientation = orientation
             Return CreateNewDocumentGroup(document)
@@ -545,6 +545,7 @@ Namespace DevExpress.XtraBars.Docking2010.Views.Tabbed
             NewGroup.Items.Add(d)
             mView.DocumentGroups.Add(NewGroup)
             mView.ShowDocuments()
+            mView.ActivateDoc(d)
             Return True
         End Function
 
@@ -893,7 +894,7 @@ Namespace DevExpress.XtraBars.Docking2010.Views.Tabbed
             If args.Cancel Then e.Cancel = True
         End Sub
 
-        ' A tab picked, or a click into a group, activates the group's shown document.
+        ' A tab picked or clicked, or a click into a group, activates the group's shown document.
         Private Sub OnTabChanged(sender As Object, e As EventArgs)
             Dim Tabs = CType(sender, DocumentsHost)
             If mSwitching OrElse Tabs.SelectedTab Is Nothing Then Return
@@ -901,6 +902,7 @@ Namespace DevExpress.XtraBars.Docking2010.Views.Tabbed
         End Sub
 
         Private Sub OnTabMouseUp(sender As Object, e As MouseEventArgs)
+            If e.Button = MouseButtons.Left Then OnTabChanged(sender, e)
             If e.Button = MouseButtons.Right Then ShowMenu(If(Manager IsNot Nothing AndAlso Manager.ContainerControl IsNot Nothing, Manager.ContainerControl.PointToClient(CType(sender, Control).PointToScreen(e.Location)), e.Location))
         End Sub
     End Class

@@ -724,4 +724,21 @@ Public Class GraphResultsTests
         Assert.Equal("14.8 14.7", Drawn(FORMGraph.GRA_Data))
         Assert.Contains("Reset to Single Tab Group", TabMenu(Tabs))
     End Sub
+
+    ' PipeOne, BothPipes and PipeThree kept, PipeOne and BothPipes opened in tabs beside
+    ' PipeThree's, then the last tab, BothPipes, split off by its tab menu's Two Horizontal Tab
+    ' Groups: BothPipes stays current; PipeOne picked in the graph list, then a click on BothPipes'
+    ' lone tab makes it current again, and Close Active Tab closes it, the others staying.
+    <Fact>
+    Public Sub SplittingOffTheLastTabKeepsItsGraphCurrent()
+        KeepProfiles({"PipeOne", "BothPipes", "PipeThree"}, "PipeOne", "BothPipes")
+        TabMenu(FORMGraph.docTabMain.Control.Parent.Parent, "Two Horizontal Tab Groups")
+        Assert.Equal("BothPipes", FORMGraph.GraphGraphset.Name)
+        Dim Lone As Control = FORMGraph.docTabMain.Control.Parent.Parent
+        FORMMDI.GraphList.lst_Current.SelectedNode = FORMMDI.GraphList.lst_Current.Nodes(0).Nodes.Cast(Of TreeNode)().Single(Function(n) n.Text = "PipeOne")
+        Assert.Equal("PipeOne", FORMGraph.GraphGraphset.Name)
+        GetType(Control).GetMethod("OnMouseUp", Hidden).Invoke(Lone, {New MouseEventArgs(MouseButtons.Left, 1, 20, 10, 0)})
+        TabMenu(Lone, "Close Active Tab")
+        Assert.Equal({"PipeThree", "PipeOne"}, FormGraphTabber.TabbedView1.Documents.Select(Function(d) CType(d.Control, GraphTilerUC).ActiveGraph.GraphGraphset.Name))
+    End Sub
 End Class
