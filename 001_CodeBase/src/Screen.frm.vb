@@ -283,6 +283,8 @@ ErrHandler:
 
         If OPT_ScreenType_Standard.Checked = True Then
 			Call EnableControlsInContainer(Me, FRM_ScreenDimensions, True, Not LoadFlag, True)
+			' The frame enables all its controls; the type's rule greys r/D again for a type that takes none.
+			Call CMB_StandardTypeScreens_SelectedIndexChanged(CMB_StandardTypeScreens, New System.EventArgs())
 		Else
 			Call EnableControlsInContainer(Me, FRM_ScreenDimensions, False, False, True)
 		End If

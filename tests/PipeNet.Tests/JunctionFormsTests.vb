@@ -618,6 +618,41 @@ Public Class JunctionFormsTests
         Next
     End Sub
 
+    ' A sharp-edged perforated plate takes no r/D: the screen window (0.432 in2 between SolverTests'
+    ' 50 ft x 0.1 ft pipes, f 0.381972) opens with its r/D box and label greyed (offered, r/D 0.8
+    ' typed there made OK refuse the plate), offers them for the round-edged plate and greys them
+    ' again back on the sharp-edged one, whose OK is taken after r/D 0.8 was typed. Hand K =
+    ' ((1 - f) + 0.707 (1 - f)^0.375)^2 / f^2 = 10.00650; pipes and screen solved together
+    ' (isothermal): 0.0983036 lbm/s.
+    <Fact>
+    Public Sub SharpEdgedScreenTakesNoRDAndRunsWithItsK()
+        Dim J As Integer = SolverTests.BuildJunctionModel(JunctionTypeEnum.SCREEN_LOSS, 1)
+        Dim Offered As New List(Of Boolean)
+        Dim K As String = Nothing
+        Dialogs.Answer(Of ScreenForm)(Sub(f)
+                                          Offered.AddRange({f.TXT_R_D.Enabled, f.LBL_R_D.Enabled})
+                                          f.CMB_StandardTypeScreens.SelectedIndex = 1
+                                          Offered.AddRange({f.TXT_R_D.Enabled, f.LBL_R_D.Enabled})
+                                          f.TXT_R_D.Text = "0.8"
+                                          f.CMB_StandardTypeScreens.SelectedIndex = 0
+                                          Offered.AddRange({f.TXT_R_D.Enabled, f.LBL_R_D.Enabled})
+                                          Change_ComboBox_ListIndex(f.CMB_FlowAreaUnits, "inches2", False, False, False)
+                                          f.TXT_FlowArea.Text = "0.432"
+                                          GetType(Control).GetMethod("OnLeave", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.TXT_FlowArea, {EventArgs.Empty})
+                                          K = f.TXT_Loss.Text
+                                          f.BTN_OK.PerformClick()
+                                          If f.Visible Then f.BTN_Cancel.PerformClick()
+                                      End Sub)
+        OpenJunctionWindow(J)
+        FORMMDI.MNU_AnalysisRun()
+
+        Assert.Empty(Dialogs.Messages)
+        Assert.Equal({False, False, True, True, False, False}, Offered)
+        Assert.Equal(10.0065, CDbl(K), 3)
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.Equal(0.0983036, PipeResults(1).Mdot, 6)
+    End Sub
+
     ' In a Constraints window's grid: scrolls to the row Name and ticks its Apply box, then types
     ' "abc" into its Value cell and Enter (refused with the window's message), then Value and Enter,
     ' as the mouse and keys reach the grid.
