@@ -113,14 +113,14 @@ Public Class AFTBarSubItem
     End Property
 
     ''' <summary>
-    ''' This reads and writes the same Caption as Text, so setting it changes the visible caption.
+    ''' This reads and writes the item's Hint, which is shown as its tooltip.
     ''' </summary>
     Friend Property ToolTipText As String Implements AFTBarItem.ToolTipText
         Get
-            Return Caption
+            Return Hint
         End Get
         Set(ByVal value As String)
-            Caption = value
+            Hint = value
         End Set
     End Property
 
