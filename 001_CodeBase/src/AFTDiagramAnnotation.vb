@@ -44,7 +44,7 @@ Friend Class AFTDiagramAnnotation
         End Get
         Set(ByVal value As Integer)
             ' A new pen is built from the current pen colour and then given the dash style.
-            Dim p As New Pen(mLine.PenColor)
+            Dim p As New Pen(mLine.PenColor, mLine.PenWidth)
             p.DashStyle = value
             mLine.Pen = p
         End Set
@@ -156,7 +156,7 @@ Friend Class AFTDiagramAnnotation
             ' file name under ProjectDir, e.g. "C:\a\b.png" becomes ProjectDir & "\b.png"; if both
             ' fail the image is cleared.
             mImagePath = value
-            If mImagePath.Trim <> "" Then
+            If mImagePath IsNot Nothing AndAlso mImagePath.Trim <> "" Then
                 Try
                     Me.Img = New Bitmap(value)
                 Catch
@@ -499,7 +499,7 @@ Friend Class AFTDiagramAnnotation
         Dim h2 As Single = h / 2
         Dim cos45 As Single = CSng(1 - (1 / Math.Sqrt(2)))
         Dim cos45_2 As Single = CSng(2 / Math.Sqrt(2))
-        Return New RectangleF(CSng(w2 * cos45 + x + borderWidth / 2), CSng(h2 * cos45 + y + borderWidth / 2), CSng(w2 * cos45_2 - borderWidth / 2), CSng(h2 * cos45_2 - borderWidth / 2))
+        Return New RectangleF(CSng(w2 * cos45 + x + borderWidth / 2), CSng(h2 * cos45 + y + borderWidth / 2), CSng(w2 * cos45_2 - borderWidth), CSng(h2 * cos45_2 - borderWidth))
     End Function
 
     ''' <summary>
