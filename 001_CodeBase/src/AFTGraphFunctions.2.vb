@@ -170,6 +170,9 @@ Partial Module RENVEVIAGraphFunctions
 
             'Find the flow range differences
             Dim NewQty As Integer = QuantityPts - 1
+            ' The requested range ends at point QuantityPts, or at QuantityPts - 1 when a zero start
+            ' was moved up by a whole step above.
+            Dim LastRangePoint As Integer = If(Instruction.FlowRange.Item2 = 0 And Not EnableBrownGarnerelFeatures, QuantityPts - 1, QuantityPts)
 
             'Adjust for the EOC (if there is one)
             If EnableBrownGarnerelFeatures And BrownGarnerelPumpCorrection Then
@@ -301,8 +304,10 @@ Partial Module RENVEVIAGraphFunctions
 
                             'Check for and save data in the Brown garnerel mode (EOC)
                             If .FlowPoint(FlowPoint) <= IncrQtys * (QuantityPts - 1) + 0.01 And .FlowPoint(FlowPoint) <= BestFitClosestEOC Then
-                                PumpSeries.XData.Add(.FlowPoint(FlowPoint))
-                                PumpSeries.YData.Add(.PipingdH(FlowPoint) * ConvertPressureToFt)
+                                If BrownGarnerelPumpEOCFlag Then
+                                    PumpSeries.XData.Add(.FlowPoint(FlowPoint))
+                                    PumpSeries.YData.Add(.PipingdH(FlowPoint) * ConvertPressureToFt)
+                                End If
                                 If FlowQty = BestFitClosestEOC Then
                                     BrownGarnerelPumpEOCPointAdded = True 'To advoid adding end of curve point again
                                 End If
@@ -328,16 +333,6 @@ Partial Module RENVEVIAGraphFunctions
 
                     'Save the system curve points within the requested flow range
                     Instruction.CurveExplanation.AppendLine()
-                    ' The loop solves up to NewQty + 1 points, but only the first QuantityPts - 1
-                    ' go into the plotted system curve. The rest only feed the station data.
-                    If FlowPoint <= QuantityPts - 1 Then
-                        SystemSeries.XData.Add(FlowQty)
-                        SystemSeries.YData.Add(SystemPressure)
-                        If BrownGarnerelPumpCorrectionFlag Then
-                            PumpCorrectionSeries.XData.Add(FlowQty)
-                            PumpCorrectionSeries.YData.Add(PumpSystemPressure)
-                        End If
-                    End If
 
                     'Add the compressor pressure rise to the system curve in order to do a graph to point comparison
                     'This code is also in solvemod sub solverloop. If we do not add to the system curve then accurate results for the graph to point are not obtained
@@ -359,6 +354,17 @@ Partial Module RENVEVIAGraphFunctions
                         JctObj(PipeIndex).JPump.PumpType = 2
                         EstimatedPumpPressure = CommonNumbers.Maximum(SystemPressure, EstimatedPumpPressure)
                         If SystemPressure < 0 Then SystemPressure = 0 'Prevent plotting erratic 0 comp dp points
+                    End If
+
+                    ' The loop solves up to NewQty + 1 points, but only those up to the top of the
+                    ' requested range go into the plotted system curve. The rest only feed the station data.
+                    If FlowPoint <= LastRangePoint Then
+                        SystemSeries.XData.Add(FlowQty)
+                        SystemSeries.YData.Add(SystemPressure)
+                        If BrownGarnerelPumpCorrectionFlag Then
+                            PumpCorrectionSeries.XData.Add(FlowQty)
+                            PumpCorrectionSeries.YData.Add(PumpSystemPressure)
+                        End If
                     End If
                 End If
             Next
