@@ -132,11 +132,11 @@ Partial Module RENVEVIAGraphFunctions
 
             'Zero out all physical constants of pump that controls total system pressure.
             'Set type to "fixed" to prevent it from trying to run a pump curve.
-            LegendText = "Operating point for each pump:"
+            Instruction.CurveExplanation.Append(vbCr & "Operating point for each pump:")
             ' Reports each pump's operating point from the solver output that exists before any
             ' pump or valve is changed below.
             For Each PumpTag As Integer In PumpCurveFactors.Keys
-                LegendText = LegendText & vbCr & vbTab & JctObj(PumpCurveFactors(PumpTag).PumpIndex).NumberAndName(True, 1, True)
+                LegendText = vbTab & JctObj(PumpCurveFactors(PumpTag).PumpIndex).NumberAndName(True, 1, True)
                 ' Indexed by junction index, so it is sized to the highest junction index.
                 Dim JctOutput(GlobalDeclarations.MaxJctIndex) As Double
 
