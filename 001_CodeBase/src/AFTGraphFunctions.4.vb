@@ -192,7 +192,8 @@ Partial Module RENVEVIAGraphFunctions
 
             'build pump curve(s)
             Dim Flow As Single
-            ' These are shared by every pump and every point. A negative DP is replaced by the
+            ' These serve the lead pump when all curves are identical; differing curves use each
+            ' pump's own last point. A negative DP is replaced by the
             ' last non-negative DP and its flow, so the plotted curve levels off instead of
             ' dipping below zero. Before any valid point, both are zero.
             Dim LastDP As Single
@@ -236,8 +237,8 @@ Partial Module RENVEVIAGraphFunctions
                             End If
                             .DP = CompressorDP(.PumpIndex, .FlowToUse * .FactorFlowToMDot, True, -1, .Speed <> 0, True, -1) * .FactorDPFromPSID
                             If .DP < 0 Then
-                                .DP = LastDP
-                                Flow = LastFlow
+                                .DP = .LastDP
+                                .FlowToUse = .LastFlow
                             Else
                                 LastDP = .DP
                                 LastFlow = Flow
@@ -256,10 +257,10 @@ Partial Module RENVEVIAGraphFunctions
                     'to just loop through the pump curves to add.
                     Dim PumpCounter As Integer = 1
                     For Each PumpTag As Integer In Instruction.PumpCurveSetByTag.Keys
-                        ' Exits before handling the tag whose counter equals the count, so N
-                        ' identical curves yield combinations of 1 to N-1 pumps and the last tag
-                        ' collects no points. With a single pump, none are collected.
-                        If PumpCounter = Instruction.PumpCurveSetByTag.Count Then Exit For
+                        ' Exits once the counter passes the count, so N identical curves yield
+                        ' combinations of 1 to N pumps. With a single pump, its own curve is
+                        ' collected.
+                        If PumpCounter > Instruction.PumpCurveSetByTag.Count Then Exit For
                         With PumpWorkingDataDictionary(PumpTag)
                             If (PumpCounter = 1) Or (Instruction.ShowCompositeCurveCombinations) Then
                                 If Not PumpFlowsDictionary_Original.ContainsKey(PumpTag) Then
@@ -306,7 +307,7 @@ Partial Module RENVEVIAGraphFunctions
                             ' A clamped FlowToUse equals EndOfCurve, so points past the end of a
                             ' curve keep repeating its last flow and DP rather than being dropped.
                             If Flow <= FlowEnd * NumPumps Then
-                                If .FlowToUse <= .EndOfCurve Then
+                                If (.FlowToUse <= .EndOfCurve) Or (.EndOfCurve <= 0) Then
                                     Dim LocalFlow As Single = .FlowToUse
                                     Dim LocalDP As Single = .DP
                                     .LastFlow = LocalFlow
