@@ -37,6 +37,9 @@ Public Class AFTLabelPoweredBy
         ' Raise the small trademark mark one pixel so it sits like a superscript.
         pt.Y -= 1
         e.Graphics.DrawString("TM", fontTM, Brushes.Black, pt)
+        fontBlue.Dispose()
+        fontTM.Dispose()
+        sf.Dispose()
     End Sub
 
     Protected Overrides Sub OnClick(ByVal e As System.EventArgs)
