@@ -447,19 +447,19 @@ Partial Module ASMEMod97
 
                 End If
 
+                Val1 = GetASME97PropertyResults(6, 0, 1, Pressure, TMIN, 1, 1)
+
+                Val3Asme = GetASME97PropertyResults(6, 0, 2, Pressure, TMAX, 1, 1)
+
+                'FLAGS OUT OF RANGE ERROR (EIC 9150)
+                If (CheckedTemp < (Val1)) Or (CheckedTemp > (Val3Asme)) Then
+                    ErrorFlag = True
+                    ErrorNumber = 9150
+                    GetRegion97_Pressure = 0
+                    Exit Function
+                End If
+
                 If (Pressure) < (PC) Then
-
-                    Val1 = GetASME97PropertyResults(6, 0, 1, Pressure, TMIN, 1, 1)
-
-                    Val3Asme = GetASME97PropertyResults(6, 0, 2, Pressure, TMAX, 1, 1)
-
-                    'FLAGS OUT OF RANGE ERROR (EIC 9150)
-                    If (CheckedTemp < (Val1)) Or (CheckedTemp > (Val3Asme)) Then
-                        ErrorFlag = True
-                        ErrorNumber = 9150
-                        GetRegion97_Pressure = 0
-                        Exit Function
-                    End If
 
                     Tsat = GetTsat(Pressure)
 
@@ -842,6 +842,7 @@ Partial Module ASMEMod97
         Next m
         ' With a single pass the result is read from slot 1 of the arrays.
         If (Upper > 1) Then
+            NumIterations = Upper
         Else
             NumIterations = 1
         End If
@@ -950,9 +951,9 @@ Partial Module ASMEMod97
         ' There XForAnom = 0.00308976 and Xi is about 4.64.
         Xi = 2 + sumai(5) / Pow((XForAnom), 0.6)
 
-        ' XForAnom reaches 1 only for Tbar of at least about 1.997 (TVal near 1292.5 K) or at most
-        ' about 0.0031. Between those, the power form is used.
-        If (XForAnom) >= 1 Then
+        ' At or above the critical temperature (Tbar of at least 1) the reciprocal form is used.
+        ' Below it, the power form is used.
+        If (Tbar) >= 1 Then
             Delt = 1 / (XForAnom)
         Else
             Delt = (sumai(6) / Pow((XForAnom), 0.6))
