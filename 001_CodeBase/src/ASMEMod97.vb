@@ -985,6 +985,20 @@ Partial Module ASMEMod97
         Dim DecreasedPressure As Double
         Dim IncreasedSpecVol As Double
         Dim DecreasedSpecVol As Double
+        Dim TauVal As Double
+        Dim DeltaVal As Double
+
+        '   Region 3, and saturated liquid above T1max, have no volume routine, so the
+        '   modulus there comes from the Region 3 density derivatives at Dval
+        If Region = 3 Or (Region = 4 And stateSaturation = 0 And TVal > T1max) Then
+            SetRegionInterpValues(3, 0)
+            TauVal = TStar3 / TVal
+            DeltaVal = Dval / DStar3
+            GetBulkModulus = Dval * Rgas * TVal / 1000.0 * _
+                (2.0 * DeltaVal * GetPhiDelta(3, TauVal, DeltaVal) + _
+                 DeltaVal * DeltaVal * GetBulkPhiDeltaDelta(TauVal, DeltaVal))
+            Exit Function
+        End If
 
         '   Compute saturated pressure in order to scale change in pressure
         PSaturated = GetPsat(TVal)
@@ -1033,6 +1047,18 @@ Partial Module ASMEMod97
             GetBulkModulus = 0.0
         End If
 
+    End Function
+    Private Function GetBulkPhiDeltaDelta(ByRef TauVal As Double, ByRef DeltaVal As Double) As Double
+        '   Second derivative of the Region 3 phi with respect to DeltaVal
+        Dim Index As Integer
+        Dim SumExpression1 As Double
+
+        SumExpression1 = -SmallN(1) / (DeltaVal * DeltaVal)
+        For Index = 2 To NumInterpValues
+            SumExpression1 = SumExpression1 + SmallN(Index) * CapI(Index) * (CapI(Index) - 1) * _
+                DeltaVal ^ (CapI(Index) - 2) * TauVal ^ CapJ(Index)
+        Next
+        GetBulkPhiDeltaDelta = SumExpression1
     End Function
     ''' <summary>
     ''' The result is the dimensionless PiVal*GammaPi. Callers multiply it by Rgas*TVal/PVal/1000 to
