@@ -42,6 +42,7 @@ Partial Friend Class AS_EnvironmentalProperties_GasUC
     End Sub
 
     Friend EnvironmentalPropData As AnalysisSetup.EnvironmentalPropertiesData
+    Private SourceEnvironmentalPropData As AnalysisSetup.EnvironmentalPropertiesData
     Friend Sub New(EnvironmentalPropDataIn As AnalysisSetup.EnvironmentalPropertiesData)
         MyBase.New()
         ' This call is required by the Windows Form Designer.
@@ -50,6 +51,7 @@ Partial Friend Class AS_EnvironmentalProperties_GasUC
         ' Edits go to a new object filled by CopyMeFrom, not to EnvironmentalPropDataIn itself.
         EnvironmentalPropData = New CodeBase.AnalysisSetup.EnvironmentalPropertiesData
         EnvironmentalPropData.CopyMeFrom(EnvironmentalPropDataIn, AnalysisSetup.Section.ALL_SECTIONS_IN_GROUP)
+        SourceEnvironmentalPropData = EnvironmentalPropDataIn
         Dim AppName As String = ""
         Dim AppNumber As Integer = GetAppNumber(AppName)
         ' For app number 20, the acceleration group is hidden. Standard conditions move up into
@@ -238,6 +240,7 @@ Partial Friend Class AS_EnvironmentalProperties_GasUC
             Case mAllData.Name
                 ComponentData.ScenarioMgr.Scenario(ComponentData.ScenarioMgr.CurrentNumber).SetSysPropsSameAsParent_Arrow(0)
         End Select
+        EnvironmentalPropData.CopyMeFrom(SourceEnvironmentalPropData, AnalysisSetup.Section.ALL_SECTIONS_IN_GROUP)
         Load_EnvironmentalProperties()
 
         Me.Cursor = Cursors.Default
