@@ -99,7 +99,7 @@ Partial Friend Class AS_SolutionMethodUC
     ' skips both checks, while index 1 with it unchecked runs them.
     If CMB_MethodType.SelectedIndex = 2 Or CMB_MethodType.SelectedIndex = 0 Or CMB_MethodType.SelectedIndex = 3 Or (If(OPT_Recommended.Checked, CMB_MethodType.SelectedIndex = 0, CMB_MethodType.SelectedIndex = 1)) Then
       CheckParameterMagnitude(TXT_LengthSegments, "Length Segment Size", 0.0F, magnitudeValueTypeEnum.greaterThanOrEqualTo, 1.0F, magnitudeValueTypeEnum.notEqualTo, Error_Renamed, False)
-      CheckParameterMagnitude(TXT_MachIncrement, "Mach Number Increment ", 0.0F, magnitudeValueTypeEnum.greaterThanOrEqualTo, 1.0F, magnitudeValueTypeEnum.greaterThanOrEqualTo, Error_Renamed, False)
+      CheckParameterMagnitude(TXT_MachIncrement, "Mach Number Increment ", 0.0F, magnitudeValueTypeEnum.greaterThanOrEqualTo, 1.0F, magnitudeValueTypeEnum.lessThanOrEqualTo, Error_Renamed, False)
     ElseIf CMB_MethodType.SelectedIndex = 5 Then
       ' An empty isothermal temperature passes here; only a number that is present is tested.
       If Not String.IsNullOrEmpty(TXT_IsothermalTemperature.Text) Then
