@@ -74,8 +74,8 @@ Partial Class AS_SolutionMethodUC
         If OPT_IncrementType_Length.Checked Then
             HideControlUndefinedIcon(TXT_NumSegments)
             If TXT_LengthSegments.Enabled Then
-                ' Length and segment count are checked against a lower bound of zero. The Mach
-                ' increment and temperature checks below span the full Single range.
+                ' Length, segment count and Mach increment are checked against a lower bound of
+                ' zero. The temperature check below spans the full Single range.
                 If ValueOK(TXT_LengthSegments.Text, 0, False, Single.MaxValue, True, CommonNumbers.ValidationDataType.Float) Then
                     HideControlUndefinedIcon(TXT_LengthSegments)
                 Else
@@ -98,7 +98,7 @@ Partial Class AS_SolutionMethodUC
         End If
 
         If TXT_MachIncrement.Enabled Then
-            If ValueOK(TXT_MachIncrement.Text, Single.MinValue, True, Single.MaxValue, True, CommonNumbers.ValidationDataType.Float) Then
+            If ValueOK(TXT_MachIncrement.Text, 0, False, Single.MaxValue, True, CommonNumbers.ValidationDataType.Float) Then
                 HideControlUndefinedIcon(TXT_MachIncrement)
             Else
                 ShowControlUndefinedIcon(TXT_MachIncrement, ArrowDirection.Right)
