@@ -393,8 +393,8 @@ Friend Class AddLossEditForm
 
     ''' <summary>
     ''' Saves the new or edited item to memory and to the custom database, then rebuilds the tree
-    ''' and highlights the saved item. In EXE_Mode any runtime error ends the handler at ErrSection
-    ''' with no message.
+    ''' and highlights the saved item. In EXE_Mode any runtime error ends the handler at ErrSection,
+    ''' which shows the error message.
     ''' </summary>
     Private Sub BTN_Accept_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Accept.Click
 
@@ -579,6 +579,7 @@ Friend Class AddLossEditForm
         Exit Sub
 
 ErrSection:
+        MsgBox("The fitting/loss could not be saved." + ControlChars.NewLine + Err.Description, MsgBoxStyle.Exclamation, AFTAppName)
 
     End Sub
 
@@ -599,10 +600,10 @@ ErrSection:
 
 	BTN_New.Enabled = True
         BTN_Close.Enabled = True
-        BTN_Edit.Enabled = True
+        BTN_Edit.Enabled = (WorkingLossIndex > 0)
         BTN_Accept.Enabled = False
         BTN_CancelEdit.Enabled = False
-        BTN_Delete.Enabled = True
+        BTN_Delete.Enabled = (WorkingLossIndex > 0)
 
 
     End Sub
