@@ -633,7 +633,7 @@ Partial Friend Class AddLossPipeForm
         If Len(Txt) > 0 Then
             CMB_AreaChangeAreaRatio.SelectedIndex = Find_ComboBox_ListIndex(CMB_AreaChangeAreaRatio, Txt, False, False)
 
-            CMB_AreaChangeAreaRatio.SelectedIndex = CMB_AreaChangeAreaRatio.AFTList.Count - 1
+            If CMB_AreaChangeAreaRatio.SelectedIndex < 0 Then CMB_AreaChangeAreaRatio.SelectedIndex = CMB_AreaChangeAreaRatio.AFTList.Count - 1
 
         Else
             ' K is recomputed directly here only when no ratio had been chosen before.
@@ -661,7 +661,7 @@ Partial Friend Class AddLossPipeForm
         If Len(Txt) > 0 Then
             CMB_AreaChangeAreaRatio.SelectedIndex = Find_ComboBox_ListIndex(CMB_AreaChangeAreaRatio, Txt, False, False)
 
-            CMB_AreaChangeAreaRatio.SelectedIndex = CMB_AreaChangeAreaRatio.AFTList.Count - 1
+            If CMB_AreaChangeAreaRatio.SelectedIndex < 0 Then CMB_AreaChangeAreaRatio.SelectedIndex = CMB_AreaChangeAreaRatio.AFTList.Count - 1
 
         Else
             Call CurrentAC_K()
