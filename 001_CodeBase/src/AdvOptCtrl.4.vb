@@ -135,7 +135,7 @@ Partial Public Class AdvOptCtrl
 86540: End Sub
 
     Private Sub CHK_IPRINT_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CMB_DiscretesAroundPenalty.Enter, TXT_PenaltyParameterMultiplier.Enter, TXT_InitialPenaltyMultiplier.Enter, _
-                               TXT_MaxBranchAndBoundDesignVars.Enter, TXT_ConstraintScaleFactor.Enter, TXT_ObjScaledValue.Enter, TXT_MaxSubIterations.Enter, TXT_ConsecutiveIterations.Enter, TXT_MaxIterations.Enter, _
+                               TXT_MaxBranchAndBoundDesignVars.Enter, TXT_ConstraintScaleFactor.Enter, TXT_ConstraintTolScaleFactor.Enter, TXT_ObjScaledValue.Enter, TXT_MaxSubIterations.Enter, TXT_ConsecutiveSubIterations.Enter, TXT_ConsecutiveIterations.Enter, TXT_MaxIterations.Enter, _
                                TXT_AbsoluteObjConvergence.Enter, TXT_RelativeObjConvergence.Enter, TXT_AbsoluteFiniteDifference.Enter, TXT_RelativeFiniteDifference.Enter, TXT_Generations.Enter, TXT_GenerationsConsecutive.Enter, _
                                TXT_GABonusFactor.Enter, TXT_GAPenaltyFactor.Enter, TXT_GAMutationRate.Enter, TXT_GACrossoverRate.Enter, TXT_GARandomNumberSeed.Enter, TXT_GAPopulation.Enter, CMB_GANumDiscreteAboveOptimum.Enter, _
                                TXT_GAPopulationMultiplier.Enter, TXT_ActiveConstraintTol.Enter, TXT_ViolatedConstraintTol.Enter, CMB_DebugSeparator.Enter, CHK_TextDebug.Enter, CHK_IPRINT.Enter
@@ -158,7 +158,7 @@ Partial Public Class AdvOptCtrl
 
     Private Sub CHK_IPRINT_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _
                                   CMB_DiscretesAroundPenalty.Leave, TXT_PenaltyParameterMultiplier.Leave, TXT_InitialPenaltyMultiplier.Leave, TXT_MaxBranchAndBoundDesignVars.Leave, _
-                                  TXT_ConstraintScaleFactor.Leave, TXT_ObjScaledValue.Leave, TXT_MaxSubIterations.Leave, TXT_ConsecutiveIterations.Leave, TXT_MaxIterations.Leave, _
+                                  TXT_ConstraintScaleFactor.Leave, TXT_ConstraintTolScaleFactor.Leave, TXT_ObjScaledValue.Leave, TXT_MaxSubIterations.Leave, TXT_ConsecutiveSubIterations.Leave, TXT_ConsecutiveIterations.Leave, TXT_MaxIterations.Leave, _
                                   TXT_AbsoluteObjConvergence.Leave, TXT_RelativeObjConvergence.Leave, TXT_AbsoluteFiniteDifference.Leave, TXT_RelativeFiniteDifference.Leave, _
                                   TXT_Generations.Leave, TXT_GenerationsConsecutive.Leave, TXT_GABonusFactor.Leave, TXT_GAPenaltyFactor.Leave, TXT_GAMutationRate.Leave, _
                                   TXT_GACrossoverRate.Leave, TXT_GARandomNumberSeed.Leave, TXT_GAPopulation.Leave, CMB_GANumDiscreteAboveOptimum.Leave, TXT_GAPopulationMultiplier.Leave, _
