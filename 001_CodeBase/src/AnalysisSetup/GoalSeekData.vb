@@ -197,9 +197,9 @@ Namespace AnalysisSetup
 
 
         ''' <summary>
-        ''' First flags values out of range, then compares each setting with a fixed default. Any
-        ''' setting that differs from its default returns OptionalUserDefined before the flag is
-        ''' read.
+        ''' First flags values out of range, returning Undefined unless goal seek is ignored, then
+        ''' compares each setting with a fixed default. Any setting that differs from its default
+        ''' returns OptionalUserDefined.
         ''' </summary>
         Private Function NumericalControlsStatus() As Status
             Dim UndefinedCTRLSettings As Boolean = False
@@ -222,6 +222,8 @@ Namespace AnalysisSetup
                 If .DOTCtrlData(26).ParamVal = 1 Then
                     If .DOTCtrlData(27).ParamVal <> -1 AndAlso Not (.DOTCtrlData(27).ParamVal >= 0) Then UndefinedCTRLSettings = True
                 End If
+
+                If UndefinedCTRLSettings AndAlso Not FORMMDI.gscAccess = gscAccessEnum.gscAccessIgnore Then Return Status.Undefined
 
                 If Not .DOTCtrlData(9).ParamVal = 0.001 Then Return Status.OptionalUserDefined
 
