@@ -312,7 +312,7 @@ Namespace AnalysisSetup
                         If .fm.CavitationModel <> fm.CavitationModel Then Answer.AppendLine(GetDifferenceStringForInput("Cavitation Model", .CavitationModelString, CavitationModelString))
                         If .fm.PSI <> fm.PSI Then Answer.AppendLine(GetDifferenceStringForInput("PSI", .fm.PSI, fm.PSI))
                         If .fm.VoidFraction <> fm.VoidFraction Then Answer.AppendLine(GetDifferenceStringForInput("Initial Void Fraction", .fm.VoidFraction, fm.VoidFraction))
-                        If .VoidReferenceString() <> VoidReferenceString() Then Answer.AppendLine(GetDifferenceStringForInput("Cavitation Model", .VoidReferenceString(), VoidReferenceString()))
+                        If .VoidReferenceString() <> VoidReferenceString() Then Answer.AppendLine(GetDifferenceStringForInput("Reference Pressure", .VoidReferenceString(), VoidReferenceString()))
 
                     End If
 
