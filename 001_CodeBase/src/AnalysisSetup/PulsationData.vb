@@ -91,7 +91,9 @@ Namespace AnalysisSetup
                     If Not (PFAData.PFAPulseStartTime = PFAPars.PFAPulseStartTime) Or (PFAData.PFAPulseStartTimeUnits <> PFAPars.PFAPulseStartTimeUnits) Then Return False
 
                     If Not (PFAData.PFAPulseMagnitudeType = PFAPars.PFAPulseMagnitudeType) Then Return False
-                    If Not (PFAData.PFAUserPulseMagnitudeValue = PFAPars.PFAUserPulseMagnitudeValue) Then Return False
+                    If PFAData.PFAPulseMagnitudeType <> 0 Then
+                        If Not (PFAData.PFAPulseMagnitudeValue = PFAPars.PFAPulseMagnitudeValue) Or (PFAData.PFAPulseMagnitudeUnits <> PFAPars.PFAPulseMagnitudeUnits) Then Return False
+                    End If
 
                     If Not (PFAData.PFAPulseSource = PFAPars.PFAPulseSource) Then Return False
                     ' The sources already match at this point, so checking this side's source is
