@@ -560,7 +560,7 @@ Partial Friend Class ElbowForm
             JctObj(CurrentJctIndex).UpdateDesignAlertUsage(DesignSetDesignAlertIndex, CBool(NewValue))
         End If
         'Set the checked state for the current tab.
-        CheckDesignAlertsOnTab()
+        CheckDesignAlertsOnTab(eventArgs)
     End Sub
 
     Private Sub LST_DesignAlerts_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles LST_DesignAlerts.SelectedIndexChanged

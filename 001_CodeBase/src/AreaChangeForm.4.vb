@@ -164,12 +164,15 @@ Partial Friend Class AreaChangeForm
 		
 	End Sub
 	
-	Private Sub CheckDesignAlertsOnTab()
+	Private Sub CheckDesignAlertsOnTab(Optional ByVal ChangingItem As System.Windows.Forms.ItemCheckEventArgs = Nothing)
+		Dim NumChecked As Integer = LST_DesignAlerts.CheckedItems.Count
+		' From ItemCheck the list still holds the item's old state, so its new state is counted instead.
+		If ChangingItem IsNot Nothing Then NumChecked += If(ChangingItem.NewValue = System.Windows.Forms.CheckState.Unchecked, 0, 1) - If(ChangingItem.CurrentValue = System.Windows.Forms.CheckState.Unchecked, 0, 1)
 		
 		With TAB_DesignAlerts
 			.Text = Trim(TAB_DesignAlerts.Text)
 			
-			If LST_DesignAlerts.CheckedItems.Count > 0 Then
+			If NumChecked > 0 Then
 				' Image 3 marks the tab when any alert is checked, and -1 removes the image.
 				.ImageIndex = 3
 			Else
@@ -567,7 +570,7 @@ Partial Friend Class AreaChangeForm
 		If DAIndex > 0 Then
 			JctObj(CurrentJctIndex).UpdateDesignAlertUsage(DAIndex, UseFlag)
 		End If
-		CheckDesignAlertsOnTab()
+		CheckDesignAlertsOnTab(e)
 	End Sub
 
 	Private Sub LST_DesignAlerts_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LST_DesignAlerts.SelectedIndexChanged

@@ -117,7 +117,7 @@ Partial Friend Class BranchForm
         ' A set ID whose index is 0 or less is not recorded on the junction.
         If t_daIndex > 0 Then JctObj(CurrentJctIndex).UpdateDesignAlertUsage(t_daIndex, t_Checked)
 
-        CheckDesignAlertsOnTab()
+        CheckDesignAlertsOnTab(e)
 
     End Sub
 

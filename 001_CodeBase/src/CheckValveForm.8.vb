@@ -335,7 +335,7 @@ get_out:
         DAIndex = DesignAlertMgr.GetDAIndexFromSetID(SetID)
         If DAIndex > 0 Then JctObj(CurrentJctIndex).UpdateDesignAlertUsage(DAIndex, mDAChecked)
 
-        Me.CheckDesignAlertsOnTab()
+        Me.CheckDesignAlertsOnTab(eventArgs)
 
     End Sub
 

@@ -357,7 +357,7 @@ ValidateEditEventArgsExit:
 
         End If
 
-        CheckDesignAlertsOnTab()
+        CheckDesignAlertsOnTab(e)
     End Sub
 
     Private Sub LST_DesignAlerts_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles LST_DesignAlerts.SelectedIndexChanged

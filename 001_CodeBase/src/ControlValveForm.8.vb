@@ -384,11 +384,14 @@ Partial Friend Class ControlValveForm
         SettingOptimizationList = False
 	End Sub
 	
-	Private Sub CheckDesignAlertsOnTab()
+	Private Sub CheckDesignAlertsOnTab(Optional ByVal ChangingItem As System.Windows.Forms.ItemCheckEventArgs = Nothing)
+		Dim NumChecked As Integer = LST_DesignAlerts.CheckedItems.Count
+		' From ItemCheck the list still holds the item's old state, so its new state is counted instead.
+		If ChangingItem IsNot Nothing Then NumChecked += If(ChangingItem.NewValue = System.Windows.Forms.CheckState.Unchecked, 0, 1) - If(ChangingItem.CurrentValue = System.Windows.Forms.CheckState.Unchecked, 0, 1)
 		
 		With TAB_DesignAlerts
 			.Text = Trim(TAB_DesignAlerts.Text)
-			If LST_DesignAlerts.CheckedItems.Count > 0 Then
+			If NumChecked > 0 Then
 				' Image 3 marks the tab when any alert is checked. NO_ITEM clears it.
 				.ImageIndex = 3
 			Else

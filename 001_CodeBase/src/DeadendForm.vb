@@ -919,12 +919,15 @@ Friend Class DeadendForm
         End With
 
     End Sub
-    Private Sub CheckDesignAlertsOnTab()
+    Private Sub CheckDesignAlertsOnTab(Optional ByVal ChangingItem As System.Windows.Forms.ItemCheckEventArgs = Nothing)
+        Dim NumChecked As Integer = LST_DesignAlerts.CheckedItems.Count
+        ' From ItemCheck the list still holds the item's old state, so its new state is counted instead.
+        If ChangingItem IsNot Nothing Then NumChecked += If(ChangingItem.NewValue = System.Windows.Forms.CheckState.Unchecked, 0, 1) - If(ChangingItem.CurrentValue = System.Windows.Forms.CheckState.Unchecked, 0, 1)
 
         With TAB_DesignAlerts
             .Text = Trim$(TAB_DesignAlerts.Text)  'Start with no checks
             ' The tab shows image 3 only when at least one alert is checked.
-            If LST_DesignAlerts.CheckedItems.Count > 0 Then .ImageIndex = 3 Else .ImageIndex = -1
+            If NumChecked > 0 Then .ImageIndex = 3 Else .ImageIndex = -1
         End With
     End Sub
     Private Sub CMB_CustomList_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CMB_CustomList.SelectedIndexChanged
@@ -1314,7 +1317,7 @@ Friend Class DeadendForm
 
         If DAIndex > 0 Then JctObj(CurrentJctIndex).UpdateDesignAlertUsage(DAIndex, state_checked)
 
-        Call CheckDesignAlertsOnTab()
+        Call CheckDesignAlertsOnTab(e)
 
     End Sub
 

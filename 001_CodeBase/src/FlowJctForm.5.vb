@@ -250,7 +250,7 @@ Partial Class FlowJctForm
         If DAid > 0 Then
             Call JctObj(CurrentJctIndex).UpdateDesignAlertUsage(DAid, UsageStatus)
         End If
-        CheckDesignAlertsOnTab()
+        CheckDesignAlertsOnTab(e)
     End Sub
 
     Private Sub LST_DesignAlerts_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles LST_DesignAlerts.SelectedIndexChanged

@@ -220,10 +220,13 @@ Partial Friend Class GeneralComponentForm
 
 	End Sub
 
-	Private Sub CheckDesignAlertsOnTab()
+	Private Sub CheckDesignAlertsOnTab(Optional ByVal ChangingItem As System.Windows.Forms.ItemCheckEventArgs = Nothing)
+		Dim NumChecked As Integer = LST_DesignAlerts.CheckedItems.Count
+		' From ItemCheck the list still holds the item's old state, so its new state is counted instead.
+		If ChangingItem IsNot Nothing Then NumChecked += If(ChangingItem.NewValue = System.Windows.Forms.CheckState.Unchecked, 0, 1) - If(ChangingItem.CurrentValue = System.Windows.Forms.CheckState.Unchecked, 0, 1)
 		With TAB_DesignAlerts
 			.Text = Trim(TAB_DesignAlerts.Text)
-			Select Case LST_DesignAlerts.CheckedItems.Count
+			Select Case NumChecked
 				Case Is > 0
 					' Any checked alert shows image 3 on the tab, and -1 removes it.
 					.ImageIndex = 3

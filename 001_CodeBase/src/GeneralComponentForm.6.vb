@@ -129,8 +129,8 @@ Partial Friend Class GeneralComponentForm
         If DAIndex > 0 Then
             JctObj(CurrentJctIndex).UpdateDesignAlertUsage(DAIndex, Selected)
         End If
-        ' This runs while the list still shows the old check state for this item.
-        CheckDesignAlertsOnTab()
+        ' The list still shows the old check state for this item, so the tab marker counts it from e.
+        CheckDesignAlertsOnTab(e)
     End Sub
 
     Private Sub LST_DesignAlerts_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles LST_DesignAlerts.SelectedIndexChanged

@@ -247,10 +247,13 @@ Partial Friend Class HexForm
             End If
         End With
     End Sub
-    Private Sub CheckDesignAlertsOnTab()
+    Private Sub CheckDesignAlertsOnTab(Optional ByVal ChangingItem As System.Windows.Forms.ItemCheckEventArgs = Nothing)
+        Dim NumChecked As Integer = LST_DesignAlerts.CheckedItems.Count
+        ' From ItemCheck the list still holds the item's old state, so its new state is counted instead.
+        If ChangingItem IsNot Nothing Then NumChecked += If(ChangingItem.NewValue = System.Windows.Forms.CheckState.Unchecked, 0, 1) - If(ChangingItem.CurrentValue = System.Windows.Forms.CheckState.Unchecked, 0, 1)
         With TAB_DesignAlerts
             .Text = VB.Trim(TAB_DesignAlerts.Text)
-            If LST_DesignAlerts.CheckedItems.Count > 0 Then
+            If NumChecked > 0 Then
                 .ImageIndex = 3
             Else
                 .ImageIndex = -1
@@ -584,7 +587,7 @@ EventExitSub:
             JctObj(CurrentJctIndex).UpdateDesignAlertUsage(DAIndex, DAused)
         End If
 
-        Call CheckDesignAlertsOnTab()
+        Call CheckDesignAlertsOnTab(e)
     End Sub
 
     Private Sub LST_DesignAlerts_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles LST_DesignAlerts.SelectedIndexChanged

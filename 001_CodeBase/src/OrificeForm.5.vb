@@ -788,7 +788,7 @@ Restart:
             JctObj(CurrentJctIndex).UpdateDesignAlertUsage(DAIndex, DAused)
         End If
 
-        Call CheckDesignAlertsOnTab()
+        Call CheckDesignAlertsOnTab(e)
     End Sub
 
     Private Sub LST_DesignAlerts_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles LST_DesignAlerts.SelectedIndexChanged

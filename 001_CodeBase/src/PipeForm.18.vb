@@ -401,7 +401,7 @@ Partial Friend Class PipeForm
         If (daID > 0) Then
             PipeObj(CurrentPipeIndex).UpdateDesignAlertUsage(daID, daState)
         End If
-        CheckDesignAlertsOnTab()
+        CheckDesignAlertsOnTab(eventArgs)
 
     End Sub
 

@@ -166,12 +166,15 @@ Partial Friend Class PressureJctForm
 
     'Description:  Ensures that the Design Alerts Tab header shows an image next to it
     '              if any Design Alerts are selected.
-    Private Sub CheckDesignAlertsOnTab()
+    Private Sub CheckDesignAlertsOnTab(Optional ByVal ChangingItem As System.Windows.Forms.ItemCheckEventArgs = Nothing)
+        Dim NumChecked As Integer = LST_DesignAlerts.CheckedItems.Count
+        ' From ItemCheck the list still holds the item's old state, so its new state is counted instead.
+        If ChangingItem IsNot Nothing Then NumChecked += If(ChangingItem.NewValue = System.Windows.Forms.CheckState.Unchecked, 0, 1) - If(ChangingItem.CurrentValue = System.Windows.Forms.CheckState.Unchecked, 0, 1)
 
         With TAB_DesignAlerts
             .Text = Trim(TAB_DesignAlerts.Text)
 
-            If LST_DesignAlerts.CheckedItems.Count > 0 Then
+            If NumChecked > 0 Then
                 ' Image 3 marks the tab while any alert is checked; -1 removes the image.
                 .ImageIndex = 3
             Else
@@ -673,10 +676,8 @@ Partial Friend Class PressureJctForm
             JctObj(CurrentJctIndex).UpdateDesignAlertUsage(DAIndex, DAused)
         End If
 
-        ' ItemCheck is raised before the new state is applied, so CheckedItems here still holds
-        ' the old state. The SelectedIndexChanged handler refreshes the tab image again
-        ' afterwards.
-        Call CheckDesignAlertsOnTab()
+        ' ItemCheck is raised before the new state is applied, so the tab marker counts it from e.
+        Call CheckDesignAlertsOnTab(e)
     End Sub
 
     Private Sub LST_DesignAlerts_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles LST_DesignAlerts.SelectedIndexChanged

@@ -176,7 +176,10 @@ Partial Friend Class PumpForm
 
     End Sub
 
-    Private Sub CheckDesignAlertsOnTab()
+    Private Sub CheckDesignAlertsOnTab(Optional ByVal ChangingItem As System.Windows.Forms.ItemCheckEventArgs = Nothing)
+        Dim NumChecked As Integer = LST_DesignAlerts.CheckedItems.Count
+        ' From ItemCheck the list still holds the item's old state, so its new state is counted instead.
+        If ChangingItem IsNot Nothing Then NumChecked += If(ChangingItem.NewValue = System.Windows.Forms.CheckState.Unchecked, 0, 1) - If(ChangingItem.CurrentValue = System.Windows.Forms.CheckState.Unchecked, 0, 1)
 
         Dim WipPage As C1.Win.C1Command.C1DockingTabPage
 
@@ -184,7 +187,7 @@ Partial Friend Class PumpForm
         WipPage = TAB_DesignAlerts
         WipPage.Text = Trim(TAB_DesignAlerts.Text) 'm12212012 remove extra space from text
         'check all fields on tab for data
-        If LST_DesignAlerts.CheckedItems.Count > 0 Then
+        If NumChecked > 0 Then
             WipPage.ImageIndex = 3 'changed to orange triangle 093012
         Else
             WipPage.ImageIndex = -1

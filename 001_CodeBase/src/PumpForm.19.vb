@@ -444,7 +444,7 @@ Partial Friend Class PumpForm
         ' is skipped.
         If DAIndex > 0 Then GlobalMod.JctObj(CurrentJctIndex).UpdateDesignAlertUsage(DAIndex, Checked)
 
-        CheckDesignAlertsOnTab()
+        CheckDesignAlertsOnTab(e)
     End Sub
 
     Private Sub LST_DesignAlerts_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles LST_DesignAlerts.SelectedIndexChanged

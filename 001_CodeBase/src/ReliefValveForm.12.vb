@@ -275,7 +275,7 @@ Partial Friend Class ReliefValveForm
 		If DAIndex > 0 Then
 			JctObj(CurrentJctIndex).UpdateDesignAlertUsage(DAIndex, DAUsed)
 		End If
-		CheckDesignAlertsOnTab()
+		CheckDesignAlertsOnTab(e)
 	End Sub
 
 	Private Sub LST_DesignAlerts_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles LST_DesignAlerts.SelectedIndexChanged

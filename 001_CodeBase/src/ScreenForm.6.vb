@@ -97,7 +97,7 @@ Partial Friend Class ScreenForm
         If intDesignAlertIndex > 0 Then
             JctObj(CurrentJctIndex).UpdateDesignAlertUsage(intDesignAlertIndex, booValue)
         End If
-        CheckDesignAlertsOnTab()
+        CheckDesignAlertsOnTab(e)
     End Sub
 
 

@@ -240,7 +240,7 @@ ErrorHandler:
         ' the junction unchanged, but the tab check below still runs.
         If Index > 0 Then Call JctObj(CurrentJctIndex).UpdateDesignAlertUsage(Index, State)
 
-        Call CheckDesignAlertsOnTab()
+        Call CheckDesignAlertsOnTab(eventArgs)
     End Sub
 
     Private Sub LST_DesignAlerts_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles LST_DesignAlerts.SelectedIndexChanged

@@ -258,7 +258,7 @@ Partial Class TankForm
             JctObj(CurrentJctIndex).UpdateDesignAlertUsage(idx, ItemIsChecked)
         End If
 
-        Call CheckDesignAlertsOnTab()
+        Call CheckDesignAlertsOnTab(e)
     End Sub
 
     Private Sub LST_DesignAlerts_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles LST_DesignAlerts.SelectedIndexChanged

@@ -67,7 +67,7 @@ Partial Friend Class TeeWyeForm
 		' Usage is updated only for a positive index. Other results leave the junction unchanged.
 		If DesignAlertIndex > 0 Then JctObj(CurrentJctIndex).UpdateDesignAlertUsage(DesignAlertIndex, NewIsChecked)
 		
-        CheckDesignAlertsOnTab()
+        CheckDesignAlertsOnTab(e)
 		
 	End Sub
 	

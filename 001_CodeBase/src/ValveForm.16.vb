@@ -545,7 +545,7 @@ Partial Friend Class ValveForm
         Dim bState As Boolean = CBool(eventArgs.NewValue)
         iDA = DesignAlertMgr.GetDAIndexFromSetID(iSetID)
         If iDA > 0 Then JctObj(CurrentJctIndex).UpdateDesignAlertUsage(iDA, bState)
-        Call CheckDesignAlertsOnTab()
+        Call CheckDesignAlertsOnTab(eventArgs)
     End Sub
 
     Private Sub LST_DesignAlerts_SelectedIndexChanged(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs) Handles LST_DesignAlerts.SelectedIndexChanged

@@ -304,7 +304,7 @@ Partial Friend Class VenturiForm
             JctObj(CurrentJctIndex).UpdateDesignAlertUsage(tidx, tbool)
         End If
 
-        CheckDesignAlertsOnTab()
+        CheckDesignAlertsOnTab(e)
 
     End Sub
 
