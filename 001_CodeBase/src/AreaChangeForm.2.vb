@@ -398,6 +398,7 @@ Partial Friend Class AreaChangeForm
             'Update this list box.
             Call FillJctCostInfo(LST_CostsInfo, FormJctObj)
         End If
+        Costfrm.Dispose()
 
 
     End Sub
@@ -535,6 +536,7 @@ Partial Friend Class AreaChangeForm
             BTN_Cancel.Enabled = False
             JumpToPipeIndex = 0
             JumpToJctIndex = 0
+            JumpFrm.Dispose()
             Exit Sub
         End If
 
@@ -572,6 +574,7 @@ Partial Friend Class AreaChangeForm
             Me.DialogResult = Windows.Forms.DialogResult.OK
             Me.Close()
         End If
+        JumpFrm.Dispose()
         Exit Sub
     End Sub
     Private Sub BTN_ChangeIcon_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_ChangeIcon.Click

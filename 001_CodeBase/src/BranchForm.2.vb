@@ -498,6 +498,7 @@ Partial Friend Class BranchForm
             FormJctObj.CopyMeFrom(JctObj(0), 9)
             Call FillJctCostInfo(LST_CostsInfo, FormJctObj)
         End If
+        MgrFrm.Dispose()
     End Sub
     Private Sub CHK_ImposedFlow_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CHK_ImposedFlow.CheckStateChanged
 
@@ -635,6 +636,7 @@ Partial Friend Class BranchForm
         If Not UnloadJctData() Then
             JumpToJctIndex = 0
             JumpToPipeIndex = 0
+            FindFrm.Dispose()
             Exit Sub
         End If
         OldJctIndex = CurrentJctIndex
@@ -659,6 +661,7 @@ Partial Friend Class BranchForm
             BTN_Cancel.Enabled = False
             JumpToPipeIndex = 0
             JumpToJctIndex = 0
+            FindFrm.Dispose()
             Exit Sub
         End If
 
@@ -700,6 +703,7 @@ Partial Friend Class BranchForm
             Me.Close()
 
         End If
+        FindFrm.Dispose()
     End Sub
     Private Sub BTN_ChangeIcon_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_ChangeIcon.Click
         ChangeJctIcon(IMG_Icon, FormJctObj)

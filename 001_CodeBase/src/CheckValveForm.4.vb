@@ -409,6 +409,7 @@ Partial Friend Class CheckValveForm
                 Me.BTN_Cancel.Enabled = False
                 Me.JumpToPipeIndex = 0
                 Me.JumpToJctIndex = 0
+                .Dispose()
                 Exit Sub
             Else
                 If .JumpToJctIndex > 0 Then
@@ -444,6 +445,7 @@ Partial Friend Class CheckValveForm
                     Me.Close()
                 End If
             End If
+            .Dispose()
         End With
 
     End Sub

@@ -536,6 +536,7 @@ Partial Friend Class CheckValveForm
             FormJctObj.CopyMeFrom(JctObj(0), 9)
             Call FillJctCostInfo(LST_CostsInfo, FormJctObj)
         End If
+        CostMgr.Dispose()
 
     End Sub
 

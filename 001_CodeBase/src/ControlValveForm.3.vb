@@ -35,6 +35,7 @@ Partial Class ControlValveForm
 			FormJctObj.CopyMeFrom(JctObj(0), 9)
 			JUNCTION.FillJctCostInfo(LST_CostsInfo, FormJctObj)
 		End If
+		CostsForm.Dispose()
 
 	End Sub
 

@@ -255,6 +255,7 @@ Partial Friend Class ControlValveForm
             DialogResult = System.Windows.Forms.DialogResult.OK
             Me.Close()
         End If
+        FindForm1.Dispose()
     End Sub
 
     Private Sub BTN_ChangeIcon_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_ChangeIcon.Click

@@ -444,6 +444,7 @@ Friend Class DeadendForm
             FormJctObj.CopyMeFrom(JctObj(0), 9)
             Call FillJctCostInfo(LST_CostsInfo, FormJctObj)
         End If
+        CostMgrForm.Dispose()
 
     End Sub
 
@@ -525,6 +526,7 @@ Friend Class DeadendForm
             Me.DialogResult = Windows.Forms.DialogResult.OK
             Me.Close()
         End If
+        JumpForm.Dispose()
 
     End Sub
 

@@ -32,6 +32,7 @@ Partial Friend Class ElbowForm
             FillJctCostInfo(LST_CostsInfo, FormJctObj)
 
         End If
+        JctCostApplyMgrForm.Dispose()
 
     End Sub
 	
@@ -191,6 +192,7 @@ Partial Friend Class ElbowForm
             Me.Close()
 
         End If
+        JumpFormObj.Dispose()
 	End Sub
 	
     Private Sub BTN_OK_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_OK.Click

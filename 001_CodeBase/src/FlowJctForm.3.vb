@@ -166,6 +166,7 @@ Partial Friend Class FlowJctForm
                 Call FillJctCostInfo(LST_CostsInfo, FormJctObj)
             End If
         End With
+        CostApplyMgr.Dispose()
 
 	End Sub
 	
@@ -515,6 +516,7 @@ Partial Friend Class FlowJctForm
                 Me.Close()
 		End If
 		End If
+		F.Dispose()
 	End Sub
     Private Sub SetFormObj()
         FormJctObj = Nothing

@@ -69,6 +69,7 @@ Partial Friend Class GeneralComponentForm
             FormJctObj.CopyMeFrom(JctObj(0), 9)
             FillJctCostInfo(LST_CostsInfo, FormJctObj)
         End If
+        XferMgrForm.Dispose()
     End Sub
 
     Private Sub GRD_LossMultiplier_AfterEdit(ByVal eventSender As System.Object, ByVal eventArgs As C1.Win.C1FlexGrid.RowColEventArgs) Handles GRD_LossMultiplier.AfterEdit
@@ -356,6 +357,7 @@ EventExitSub:
                 Me.Close()
             End If
         End If
+        X.Dispose()
     End Sub
 
     Private Sub BTN_OK_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_OK.Click

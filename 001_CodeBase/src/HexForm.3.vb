@@ -29,6 +29,7 @@ Partial Friend Class HexForm
             Call FormJctObj.CopyMeFrom(GlobalMod.JctObj(0), 9)
             Call JUNCTION.FillJctCostInfo(LST_CostsInfo, FormJctObj)
         End If
+        CostFormObj.Dispose()
 
     End Sub
 

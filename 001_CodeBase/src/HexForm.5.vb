@@ -525,6 +525,7 @@ EventExitSub:
             Me.DialogResult = System.Windows.Forms.DialogResult.OK
             Me.Close()
         End If
+        NewForm.Dispose()
     End Sub
     Private Sub BTN_OK_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_OK.Click
 

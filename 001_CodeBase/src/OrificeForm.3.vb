@@ -721,6 +721,7 @@ EXIT_HANDLER:
             Call FillJctCostInfo(LST_CostsInfo, FormJctObj)
 
         End If
+        JctCostMgrForm.Dispose()
 
     End Sub
 

@@ -98,6 +98,7 @@ Partial Friend Class OrificeForm
             BTN_Cancel.Enabled = False
             JumpToPipeIndex = 0
             JumpToJctIndex = 0
+            FindForm.Dispose()
             Exit Sub
         End If
 
@@ -144,6 +145,7 @@ Partial Friend Class OrificeForm
             Me.Close()
 
         End If
+        FindForm.Dispose()
 
     End Sub
     Private Sub BTN_OK_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_OK.Click

@@ -142,6 +142,7 @@ Partial Friend Class PipeForm
             FormPipeObj.CopyMeFrom(PipeObj(0), 2)
             FillPipeCostInfo(LST_CostsInfo, FormPipeObj)
         End If
+        laywind.Dispose()
     End Sub
 
     Private Sub BTN_ShowElevGraph_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_ShowElevGraph.Click

@@ -743,6 +743,7 @@ Partial Friend Class PipeForm
             Me.DialogResult = System.Windows.Forms.DialogResult.OK
             Me.Close()
         End If
+        JumpForm.Dispose()
     End Sub
     Private Sub BTN_SizingSummary_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_SizingSummary.Click
 

@@ -964,6 +964,7 @@ Partial Friend Class PressureJctForm
 			Me.DialogResult = System.Windows.Forms.DialogResult.OK
 			Me.Close()
 		End If
+		F.Dispose()
 		
 	End Sub
 End Class

@@ -743,6 +743,7 @@ Partial Friend Class PressureJctForm
             FormJctObj.CopyMeFrom(JctObj(0), 9)
             Call FillJctCostInfo(LST_CostsInfo, FormJctObj)
         End If
+        MgrFrm.Dispose()
     End Sub
 
     Private Sub BTN_ChangeIcon_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_ChangeIcon.Click

@@ -700,6 +700,7 @@ Partial Friend Class PumpForm
             DialogResult = System.Windows.Forms.DialogResult.OK
             Me.Close()
         End If
+        FindFrmObj.Dispose()
 
     End Sub
 

@@ -788,6 +788,7 @@ Partial Friend Class PumpForm
             ' costs.
             FillJctCostInfo(LST_CostsInfo, FormJctObj)
         End If
+        frmp.Dispose()
     End Sub
     Private Sub CHK_CheckValve_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CHK_CheckValve.CheckStateChanged
 

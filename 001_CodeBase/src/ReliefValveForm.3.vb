@@ -397,6 +397,7 @@ ExitSub:
             Me.BTN_Cancel.Enabled = False
             JumpToPipeIndex = 0
             JumpToJctIndex = 0
+            JumpFrm.Dispose()
             Exit Sub
         ElseIf JumpFrm.JumpToJctIndex > 0 Then
 
@@ -429,6 +430,7 @@ ExitSub:
             Me.DialogResult = System.Windows.Forms.DialogResult.OK
             Me.Close()
         End If
+        JumpFrm.Dispose()
 
     End Sub
     Private Sub BTN_ChangeIcon_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_ChangeIcon.Click

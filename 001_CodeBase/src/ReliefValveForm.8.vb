@@ -133,6 +133,7 @@ Partial Friend Class ReliefValveForm
 
             JUNCTION.FillJctCostInfo(LST_CostsInfo, FormJctObj)
         End If
+        CostForm.Dispose()
     End Sub
 
     Private Sub mEditGrid_ItemClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolStripItemClickedEventArgs) Handles mEditGrid.ItemClicked

@@ -739,6 +739,7 @@ Partial Friend Class ScreenForm
       FormJctObj.CopyMeFrom(JctObj(0), 9)
       FillJctCostInfo(LST_CostsInfo, FormJctObj)
     End If
+    JctCostApplyForm.Dispose()
 
   End Sub
 	

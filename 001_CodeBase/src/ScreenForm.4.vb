@@ -77,6 +77,7 @@ Partial Friend Class ScreenForm
 				Me.Close()
 			End If
 		End If
+		J.Dispose()
 	End Sub
 	
 	Private Sub BTN_ChangeIcon_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_ChangeIcon.Click

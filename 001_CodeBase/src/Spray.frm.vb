@@ -437,6 +437,7 @@ Partial Friend Class SprayForm
 			FormJctObj.CopyMeFrom(JctObj(0), 9)
 			FillJctCostInfo(LST_CostsInfo, FormJctObj)
 		End If
+		CostDialog.Dispose()
 
     End Sub
 	

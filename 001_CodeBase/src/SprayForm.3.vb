@@ -413,6 +413,7 @@ Partial Friend Class SprayForm
                 Me.Close()
             End If
         End If
+        FindForm.Dispose()
     End Sub
 
     Private Sub BTN_ChangeIcon_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_ChangeIcon.Click

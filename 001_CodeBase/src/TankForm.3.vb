@@ -476,6 +476,7 @@ Partial Friend Class TankForm
                 Me.Close()
             End If
         End If
+        JumpForm.Dispose()
     End Sub
     Private Sub BTN_ChangeIcon_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_ChangeIcon.Click
         Dim IMG_IconControl As System.Windows.Forms.PictureBox

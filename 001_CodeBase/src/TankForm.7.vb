@@ -289,6 +289,7 @@ Partial Friend Class TankForm
             FormJctObj.CopyMeFrom(JctObj(0), 9)
             FillJctCostInfo(LST_CostsInfo, FormJctObj)
         End If
+        MyForm.Dispose()
     End Sub
     Private Sub GRD_TransientData_FirstTransient_BeforeEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles GRD_TransientData_FirstTransient.BeforeEdit
         ' Column 0 is never editable in the transient grids.

@@ -463,6 +463,7 @@ Partial Friend Class TeeWyeForm
                 Me.Close()
             End If
         End If
+        Find.Dispose()
 
     End Sub
 

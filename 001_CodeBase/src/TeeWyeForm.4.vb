@@ -454,6 +454,7 @@ Partial Friend Class TeeWyeForm
 			FormJctObj.CopyMeFrom(JctObj(0), 9)
 			Call FillJctCostInfo(LST_CostsInfo, FormJctObj)
 		End If
+		CSPForm.Dispose()
 	End Sub
 	
 	Private Sub CMB_Pipes_a_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CMB_Pipes_a.SelectedIndexChanged

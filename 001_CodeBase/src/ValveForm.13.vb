@@ -88,6 +88,7 @@ Partial Friend Class ValveForm
             FormJctObj.CopyMeFrom(GlobalMod.JctObj(0), 9)
             FillJctCostInfo(LST_CostsInfo, FormJctObj)
         End If
+        SetCostForm.Dispose()
     End Sub
     Private Sub CHK_Special_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CHK_Special.CheckStateChanged
         If (CHK_Special.CheckState = System.Windows.Forms.CheckState.Checked) Then

@@ -246,6 +246,7 @@ Partial Friend Class ValveForm
             BTN_Cancel.Enabled = False
             JumpToPipeIndex = 0
             JumpToJctIndex = 0
+            JumpForm.Dispose()
             Exit Sub
         End If
 
@@ -280,6 +281,7 @@ Partial Friend Class ValveForm
             DialogResult = System.Windows.Forms.DialogResult.OK
             Me.Close()
         End If
+        JumpForm.Dispose()
 
     End Sub
     Private Sub BTN_OK_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_OK.Click

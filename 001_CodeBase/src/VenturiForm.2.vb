@@ -286,6 +286,7 @@ Partial Friend Class VenturiForm
             FormJctObj.CopyMeFrom(JctObj(0), 9)
             FillJctCostInfo(LST_CostsInfo, FormJctObj)
         End If
+        CostApplyForm.Dispose()
     End Sub
 
     Private Sub CHK_ElevationSame_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CHK_ElevationSame.CheckStateChanged

@@ -435,6 +435,7 @@ Partial Friend Class VenturiForm
             'Disable cancel key on Pipe form so user can't cancel out--will get error in user's eyes.
             BTN_Cancel.Enabled = False
             JumpToPipeIndex = 0 : JumpToJctIndex = 0
+            frm.Dispose()
             Exit Sub
         End If
         'At this point, a jump CAN and probably WILL be made.
@@ -479,6 +480,7 @@ Partial Friend Class VenturiForm
             Me.DialogResult = System.Windows.Forms.DialogResult.OK
             Me.Close() 'Don't use form closing function here
         End If
+        frm.Dispose()
     End Sub
 
     Private Sub BTN_ChangeIcon_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_ChangeIcon.Click
