@@ -245,8 +245,10 @@ Friend Class CAddLossCategory
             End If
         Next
 
-        mvarCount = mvarCount - 1
-        ReDim Preserve mvarLossItemIndex(mvarCount)
+        If ItemDeleted Then
+            mvarCount = mvarCount - 1
+            ReDim Preserve mvarLossItemIndex(mvarCount)
+        End If
 
     End Sub
 
@@ -358,7 +360,7 @@ Friend Class CAddLossCategory
             .Cols = NumColumns + 1
 
             .TextMatrix(0, 0) = "Type"
-            .Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpAlignment, 0, 1) = C1.Win.C1FlexGrid.Classic.AlignmentSettings.flexAlignLeftCenter
+            .Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpAlignment, 0, 0) = C1.Win.C1FlexGrid.Classic.AlignmentSettings.flexAlignLeftCenter
 
             .TextMatrix(0, 1) = "Quantity"
             .Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpAlignment, 0, 1) = C1.Win.C1FlexGrid.Classic.AlignmentSettings.flexAlignCenterCenter
