@@ -804,7 +804,7 @@ Friend Class CConstraintManager
                 mvarConstraintType(Index) = pipeconstEnums.CNPIPE_MIN_DPO
                 mvarConstraintUnitType(Index) = UnitsConversion.UnitsConstants.U_DP
                 mvarConstraintValidClosed(Index) = False
-                mvarConstraintMinMax(Index) = 1
+                mvarConstraintMinMax(Index) = -1
                 mvarConstraintTypeFamilyName(Index) = "Pressure Drop Stagnation"
                 mvarConstraintTypeLocation(Index) = -1 ' added Rev 809 d5/23/1878
 
@@ -822,7 +822,7 @@ Friend Class CConstraintManager
                 mvarConstraintType(Index) = pipeconstEnums.CNPIPE_MIN_DP
                 mvarConstraintUnitType(Index) = UnitsConversion.UnitsConstants.U_DP
                 mvarConstraintValidClosed(Index) = False
-                mvarConstraintMinMax(Index) = 1
+                mvarConstraintMinMax(Index) = -1
                 mvarConstraintTypeFamilyName(Index) = "Pressure Drop Static"
                 mvarConstraintTypeLocation(Index) = -1 ' added Rev 809 d5/23/1878
 
@@ -1539,11 +1539,10 @@ Friend Class CConstraintManager
         End If
 
 ErrHandler:
-        ' ErrFlag becomes -1 only if a helper has already set it. A header that does not start
-        ' with "Constraint" while ErrFlag is 0 ends the read with ErrFlag still 0. In that
-        ' case the remaining sets are left unread, and the sets created so far stay in the
-        ' manager.
-        If ErrFlag <> 0 Then ErrFlag = -1 'Error Condition
+        ' Every path here ends the read with ErrFlag -1. A header that does not start with
+        ' "Constraint" leaves the remaining sets unread, and the sets created so far stay in
+        ' the manager.
+        ErrFlag = -1 'Error Condition
         Exit Sub
     End Sub
 
