@@ -224,9 +224,9 @@ Friend Class CConstraintSet
                 ' than a pool position, so copying works between pools ordered differently.
                 cTypeID = .ConstraintType(ipt)
                 itype = mvarLocalConstraintManager.GetConstrintIndexFromID(cTypeID)
-                ' The name is taken from this pool so that the name fallback matches this pool's
-                ' spelling.
-                ctypeName = mvarLocalConstraintManager.ConstraintTypeName(itype)
+                ' The name is taken from the other set's pool so that the name fallback still has
+                ' a name when the type ID is absent from this pool.
+                ctypeName = .mvarLocalConstraintManager.ConstraintTypeName(.ConstraintIndex(ipt))
                 cVal = .ConstraintValue(ipt)
                 cUnits = .ConstraintUnits(ipt)
                 AddOK = AddConstraintParam(cTypeID, ctypeName, cVal, cUnits)
