@@ -239,11 +239,11 @@ Friend Class CCustomFluid
         fileID = FreeFile()
         FileOpen(fileID, myFile, OpenMode.Input, OpenAccess.Default, OpenShare.Shared)
         FindHeading(fileID, DatabaseObj(1).GetDBSectionHeader(1, False), ErrFlag)
-        If ErrFlag Then Exit Sub
+        If ErrFlag Then FileClose(fileID) : Exit Sub
         ' The count read here sets how many lines after it are scanned. Lines beyond that count
         ' are never looked at.
         ReadNumberOfItems(fileID, "Number", NumFluids, ErrFlag)
-        If ErrFlag Then Exit Sub
+        If ErrFlag Then FileClose(fileID) : Exit Sub
         For i = 1 To NumFluids
             q = 1
             MyLine = LineInput(fileID)
