@@ -235,11 +235,11 @@ Friend Class CCustomJct
 
             ' find the custom junction section
             FindHeading(FileNumJct, AllJctTypeObj.GetCustomHeader(JctType), ErrFlag, False, False)
-            If ErrFlag <> 0 Then Exit Sub
+            If ErrFlag <> 0 Then FileClose(FileNumJct) : Exit Sub
 
             ' and read the number of custom pipes
             ReadNumberOfItems(FileNumJct, "Number", RecNum, ErrFlag, False)
-            If ErrFlag <> 0 Then Exit Sub
+            If ErrFlag <> 0 Then FileClose(FileNumJct) : Exit Sub
 
         Else
             ' otherwise there is only one record and it is on the project file
@@ -344,7 +344,7 @@ Friend Class CCustomJct
                 ' Now load all the unique internal values
                 ' Place the remaining junction data up to 5000 characters in the string for the custom jct to use
                 ' If the same type of junction is internally used, it MUST determine its String maxlength and properl split
-                Call mvarInternalType.ParseJctTypeData(strData, tmpSetNum, SepType, True, TempPressFlag, ErrFlag)
+                If Not mvarInternalType Is Nothing Then Call mvarInternalType.ParseJctTypeData(strData, tmpSetNum, SepType, True, TempPressFlag, ErrFlag)
 
                 ' close file
                 If DBSourceNum > 0 Then
