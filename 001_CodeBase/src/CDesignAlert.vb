@@ -274,6 +274,7 @@ CleanUpAndExit:
 
 errHandler:
         EndCharPos = -1
+        ParseData = EndCharPos
 
 CleanUpAndExit:
         Exit Function
@@ -786,6 +787,7 @@ Friend Class CDynArray
                 mvarSecondElement(pnt + 1) = mvarSecondElement(pnt)
             Next pnt
             mvarElement(InsertionPosition) = Value
+            mvarSecondElement(InsertionPosition) = Nothing
         End If
 
         'return this value regardless
@@ -805,6 +807,7 @@ errHandler:
         '******************************************************
         mvarNumElements = 0
         Erase mvarElement
+        Erase mvarSecondElement
     End Sub
 
     Public Sub CopyArrayFrom(ByRef OtherArray As CDynArray)
