@@ -75,7 +75,7 @@ Friend Class CDesignAlertItem
                                     If SystemData.AmbientPressureVariation = GlobalMod.AmbientPressureVariationEnum.ConstantPressure Then
                                         ConvParameterValue += SystemData.PAmbientPSIA
                                     Else
-                                        ConvParameterValue = -9999
+                                        DAHitInstance.SpecialCalcFlag = 2
                                     End If
                                 Else
                                     ConvParameterValue = ConvertPressure(Value, Units, "psia")

@@ -121,7 +121,8 @@ Class DesignAlert
                                 ' A gage limit is taken in psig and, under constant ambient
                                 ' pressure, PAmbientPSIA is added so it is compared as absolute
                                 ' pressure. Example: 10 psig with 14.7 psia ambient gives 24.7.
-                                ' With varying ambient the limit is set to -9999 instead.
+                                ' With varying ambient the value stays in psig and SpecialCalcFlag 2
+                                ' makes DAParamMustBeConverted return True for this object.
                                 If Units_Mod.IsGagePress(Units) Then
                                     NewDAHit.ParameterConvertedForChecking = Units_Mod.ConvertPressure(Value, Units, "psig", -1.0)
                                     ' Flag 1 records that the limit was entered as gage pressure.
@@ -130,10 +131,7 @@ Class DesignAlert
                                         'Need to add location pressure for check
                                         NewDAHit.ParameterConvertedForChecking += ComponentData.SystemData.PAmbientPSIA
                                     Else
-                                        'Unusual case a pipe that is cut if one end uses ambient pressure and other does not and it is cut and/or unconnected
-                                        ' then we have problems with this so exclude it.  As we cannot guess which pressure to pick we reject alert.
-                                        ' If we were not rejecting alert we would need to save this and do it for all calcs.
-                                        NewDAHit.ParameterConvertedForChecking = -9999.0F
+                                        NewDAHit.SpecialCalcFlag = 2
                                     End If
                                 Else
                                     ' Absolute units need no ambient offset.
@@ -145,9 +143,7 @@ Class DesignAlert
                             Case 164
                                 NewDAHit.ParameterConvertedForChecking = Units_Mod.ConvertPressure(Value, Units, "psid", -1.0)
 
-                            ' Same as parameter 10 except when ambient varies: the value stays in
-                            ' psig and SpecialCalcFlag 2 makes DAParamMustBeConverted return True
-                            ' for this object.
+                            ' Same as parameter 10.
                             Case 13
                                 If Units_Mod.IsGagePress(Units) Then
                                     NewDAHit.ParameterConvertedForChecking = Units_Mod.ConvertPressure(Value, Units, "psig", -1.0)
@@ -393,8 +389,8 @@ Class DesignAlert
 
     End Sub
     ''' <summary>
-    ''' True only for SpecialCalcFlag 2: pipe parameters 140 and 141, and pipe parameter 13 in gage
-    ''' units with varying ambient. An unknown tag throws inside the Try, and the function then
+    ''' True only for SpecialCalcFlag 2: pipe parameters 140 and 141, and pipe parameters 10 and 13
+    ''' in gage units with varying ambient. An unknown tag throws inside the Try, and the function then
     ''' returns the default False.
     ''' </summary>
     Friend Function DAParamMustBeConverted(ByVal LocalObjTag As Integer) As Boolean
