@@ -199,7 +199,7 @@ Friend Class CDesignAlertManager
         Dim DANodeKey As String
         Dim ParameterNodeKey As String
         Dim ObjNodeKey As String
-        Dim DAImageList As New ImageList
+        Static DAImageList As New ImageList
         Dim ParameterIndex As Integer
         Dim FirstDAIndex As Integer
         Dim SetNodeObjType As Integer
@@ -718,11 +718,11 @@ ErrHandler:
             GetInputLine(SearchString, ReadError, Result, ErrLocation)
             If ReadError > 0 Then
                 'Create new design alert object
-                DesignAlertSet(DAIndex) = New CDesignAlertSet
+                DesignAlertSet(NumDesignAlertSets + 1) = New CDesignAlertSet
                 ' ParseData returning 0 means success. Only successful parses raise
-                ' NumDesignAlertSets. The new object stays in slot DAIndex either way, so slots
-                ' and count line up only when every record parses.
-                ParseSuccessful = DesignAlertSet(DAIndex).ParseData(Result)
+                ' NumDesignAlertSets. Each record is parsed into the slot after the last good
+                ' set, so a failed record is overwritten by the next one.
+                ParseSuccessful = DesignAlertSet(NumDesignAlertSets + 1).ParseData(Result)
 
                 'If successful then increment design alert array
                 If ParseSuccessful = 0 Then NumDesignAlertSets = NumDesignAlertSets + 1
