@@ -778,7 +778,7 @@ Friend Class CGroup
                 If Not IsJctInGroup(ObjTag) Then AddJct(ObjTag)
             ElseIf ObjTag < 0 Then
                 ObjTag = Math.Abs(ObjTag)
-                If IsJctInGroup(ObjTag) Then AddJct(ObjTag)  '###schema changed from remove 3/12/2013
+                If IsJctInGroup(ObjTag) Then RemoveJct(ObjTag, False)  ' not in the new group
             End If
         Next i
 
