@@ -140,7 +140,7 @@ ErrorHandler:
         Set(ByVal Value As String)
             If Value = mvarSolverThicknessUnits Then Exit Property
 
-            If UnitsExist(mvarSolverThicknessUnits) = False Then Exit Property
+            If UnitsExist(Value) = False Then Exit Property
             mvarSolverThicknessUnits = Value
             mvarSolverThicknessFeet = mvarSolverThickness * UNITS.Convert_To_Feet(mvarSolverThicknessUnits)
         End Set
@@ -153,9 +153,12 @@ ErrorHandler:
         Set(ByVal Value As Single)
             If Value = mvarSolverThickness Then Exit Property
 
-            If UnitsExist(mvarSolverThicknessUnits) = False Then Exit Property
+            ' As with Thickness, the feet value waits for recognised units, so thickness and
+            ' units may be set in either order.
             mvarSolverThickness = Value
-            mvarSolverThicknessFeet = mvarSolverThickness * UNITS.Convert_To_Feet(mvarSolverThicknessUnits)
+            If UnitsExist(mvarSolverThicknessUnits) Then
+                mvarSolverThicknessFeet = mvarSolverThickness * UNITS.Convert_To_Feet(mvarSolverThicknessUnits)
+            End If
         End Set
     End Property
 
@@ -216,6 +219,7 @@ ErrorHandler:
 
         returndata = ""
         scendatasource = datasourceEnum.datasourceParent
+        originType = 94
         ' In this mode only the scenario string is read and ParentPos is not advanced. Each field
         ' is prefixed with a comma, so the result starts with one.
         If OnlyExamineScenarioFlag = 1 Then
