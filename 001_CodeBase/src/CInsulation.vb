@@ -317,6 +317,7 @@ Friend Class CInsulation
 					Exit Sub
 				End If
 			Next 
+			FileClose(FileNum)
 			
 		Catch ex As Exception
 			WriteLog(ex)
