@@ -386,7 +386,7 @@ Friend Class CJctAreaChange
                 End If
 
                 'Can this happen - Yes for manifold and others where the pipe number are zero
-                If PipeArea = 0 And PipeArea = 0 Then
+                If branchpipeArea = 0 And PipeArea = 0 Then
                     TempLossFactor = 0
                     ' Returning here also skips the CdASolverSet call at the end, so the parent's
                     ' CdA is not refreshed on this path.
@@ -593,7 +593,7 @@ Friend Class CJctAreaChange
                     PrevLineNumber = Index
                     Exit For
                 End If
-            ElseIf Index = mvarNumPropDefs Then
+            ElseIf Index = mvarNumPropDefs And PrevLineNumber >= 0 Then
                 PrevLineNumber = 0
                 DefinedString = ""
             End If
@@ -813,6 +813,9 @@ Friend Class CJctAreaChange
                 Else
                     ClipString = ClipString & vbTab & "None"
                 End If
+
+            Case jctachnglistItems.jctachnglistCostDBDesc
+                ClipString = ClipString & vbTab & JctCostDBDesc
 
         End Select
 
@@ -1076,7 +1079,7 @@ Friend Class CJctAreaChange
 
         'First, update the default labels
         With GEGrid
-            For Index = 0 To .Rows - 1
+            For Index = .Rows - 1 To 0 Step -1
                 If .Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpText, Index, 3) = "Inlet Elevation" Then
                     .TextMatrix(Index, 3) = "Elevation"
                 ElseIf .Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpText, Index, 3) = "Outlet Elevation" Then
@@ -1470,7 +1473,7 @@ Friend Class CJctAreaChange
         End If
 
         'Check Base Area
-        If mvarBaseAreaType >= BaseAreaTypeEnum.baseareaUserArea Then
+        If mvarBaseAreaType = BaseAreaTypeEnum.baseareaUserArea Or mvarBaseAreaType = BaseAreaTypeEnum.baseareaUserDiameter Then
             ' Only user-entered base areas are checked. Both a value above 0 and recognised units
             ' are required.
             mvarNumPropDefs = mvarNumPropDefs + 1

@@ -772,9 +772,9 @@ Partial Friend Class CJctHeatExch
 			End If
 		End If
 		
-		' Base area types 2 and 3 need a positive value and units. Types 0 and 1 take the area
+		' Base area types 2 and 3 need a positive value and units. Types 0, 1, 4 and 5 take the area
 		' from a connected pipe and are not checked.
-		If mvarBaseAreaType >= 2 Then
+		If mvarBaseAreaType = 2 Or mvarBaseAreaType = 3 Then
 			mvarNumPropDefs = mvarNumPropDefs + 1
 			mvarPropDefString(mvarNumPropDefs) = "Base Area"
 			If mvarBaseAreaValue <= 0 Or Not UnitsExist(mvarBaseAreaUnits) Then

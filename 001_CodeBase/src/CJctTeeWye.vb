@@ -387,7 +387,7 @@ Friend Class CJctTeeWye
 					PrevLineNumber = NumDefLines
 					Exit For
 				End If
-			ElseIf NumDefLines = mvarNumPropDefs Then 
+			ElseIf NumDefLines = mvarNumPropDefs And PrevLineNumber >= 0 Then 
 				PrevLineNumber = 0
 				DefinedString = ""
 			End If

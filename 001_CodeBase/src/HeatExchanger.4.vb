@@ -859,7 +859,7 @@ Partial Friend Class HeatExchanger
                 Else
                     ' This is not a defined/undefined row.  Start searching in the index for the
                     ' next row with the proper status.
-                    If i = mvarNumPropDefs Then
+                    If i = mvarNumPropDefs And PrevLineNumber >= 0 Then
                         PrevLineNumber = 0
                         DefinedString = ""
                         Exit Sub
