@@ -569,7 +569,7 @@ Partial Friend Class CJctCheckValve
                     PrevLineNumber = j
                     Exit For
                 End If
-            ElseIf j = mvarNumPropDefs Then
+            ElseIf j = mvarNumPropDefs And PrevLineNumber >= 0 Then
                 PrevLineNumber = 0
                 DefinedString = ""
             End If
