@@ -224,7 +224,7 @@ Partial Friend Class CJctCheckValve
             'Deal with old and new way of getting elevation data, for example,
             '                old:  Inlet Elevation, Outlet Elevation
             '                new:  Elevation
-            For Index = 0 To (.Rows - 1)
+            For Index = (.Rows - 1) To 0 Step -1
                 If .Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpText, Index, 3) = "Inlet Elevation" Then
                     .TextMatrix(Index, 3) = "Elevation"
                 ElseIf .Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpText, Index, 3) = "Outlet Elevation" Then
