@@ -177,7 +177,7 @@ Partial Friend Class CJctCommon
                             J = JctConstraints.GetConstraintSetIndex(.specificjunctiontype.ConstraintName(I))
                             If J > 0 Then
                                 If JctConstraints.IsRelevantConstraintSet(Me.JctType, JctConstraints.ConstraintSet(J)) = True Then
-                                    Me.specificjunctiontype.AddConstraint.SpecificJunctionType.ConstraintName(I)
+                                    Me.specificjunctiontype.AddConstraint(.SpecificJunctionType.ConstraintName(I))
                                 End If
                             End If
                         Next I
