@@ -606,11 +606,11 @@ Partial Friend Class CJctCommon
         ' 116.
         If OrigFileIsAnOlderAppVersion Then
             CenterX = ConvertTwipsToPixelsX(TempSingle) + GoJunction.Image.Image.Size.Width / 2
-            CenterY = ConvertTwipsToPixelsX(TempSingle2) + GoJunction.Image.Image.Size.Height / 2
+            CenterY = ConvertTwipsToPixelsY(TempSingle2) + GoJunction.Image.Image.Size.Height / 2
             ' In older files the VR label position is an offset from the node's top-left, so it is
             ' made absolute here.
-            VRLabelX = ((GoJunction.Left)) + VRLabelX
-            VRLabelY = ((GoJunction.Top)) + VRLabelY
+            If VRLabelX > (-999999.0!) Then VRLabelX = ((GoJunction.Left)) + VRLabelX
+            If VRLabelY > (-999999.0!) Then VRLabelY = ((GoJunction.Top)) + VRLabelY
         Else
             CenterX = TempSingle
             CenterY = TempSingle2

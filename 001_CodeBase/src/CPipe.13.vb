@@ -248,10 +248,8 @@ Partial Friend Class CPipe
         Call GetSingleData(DataString, indexPosition, sepType, VRLabelY, ErrNum)
 
         If newRead Then
-            VRLabelX = GRAPHICS.ConvertTwipsToPixelsX(VRLabelX)
-            VRLabelY = GRAPHICS.ConvertTwipsToPixelsY(VRLabelY)
-            VRLabelX = XCenter + VRLabelX
-            VRLabelY = YCenter + VRLabelY
+            If VRLabelX > (-999999.0!) Then VRLabelX = XCenter + GRAPHICS.ConvertTwipsToPixelsX(VRLabelX)
+            If VRLabelY > (-999999.0!) Then VRLabelY = YCenter + GRAPHICS.ConvertTwipsToPixelsY(VRLabelY)
         End If
 
 
