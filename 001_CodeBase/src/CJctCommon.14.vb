@@ -105,7 +105,7 @@ Partial Friend Class CJctCommon
 			Next
 			' Zero entries are empty slots and are never passed to RemovePipe.
 			If IsNewPipe = True And Math.Abs(PipeNumbers(iPipe)) > 0 Then
-				PipeReconnected = CBool(RemovePipe(PipeNumbers(iPipe)))
+				PipeReconnected = PipeReconnected Or CBool(RemovePipe(PipeNumbers(iPipe)))
 			End If
 		Next
 
