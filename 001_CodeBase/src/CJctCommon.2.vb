@@ -388,10 +388,11 @@ Partial Friend Class CJctCommon
             Dim JctInd As Integer
             Dim EventInd As Integer
             If Value <> mvarNumber Then
-                ' While loading, the registry, scenario, graph, bookmark, group, raw data and heat
-                ' exchanger updates are skipped. The pipe tag update and the assignment itself
-                ' still run.
+                ' While loading, the registry, scenario, graph, bookmark, group, raw data, heat
+                ' exchanger and (OldNumber staying 0) event reference updates are skipped. The pipe
+                ' tag update and the assignment itself still run.
                 If Not LoadFlag Then
+                    OldNumber = mvarNumber
                     JctTagRegister.ChangeTag(mvarNumber, Value, ScenarioMgr.CurrentPathName, JctIndex, JctType)
                     ScenarioMgr.Scenario(ScenarioMgr.CurrentNumber).ChangeScenarioJctPipe(objtypesEnum.objtypeJct, mvarNumber, Value, mvarName, JctType)
                     ScenarioMgr.ChangeChildrenTags(1, ScenarioMgr.CurrentPathName, mvarNumber, Value, mvarName, JctType)
