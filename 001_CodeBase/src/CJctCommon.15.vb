@@ -57,7 +57,7 @@ Partial Class CJctCommon
                 Call GetSingleData(ArchiveString, ArchiveStringCount, intSepType, sngData, errNum)
                 CostTypeAmount(i) = sngData
                 Call GetStringData(ArchiveString, ArchiveStringCount, intSepType, strData, errNum, True)
-                CostTypeDBDesc(i) = strData
+                CostTypeDBDesc(i) = AddFluidComma(strData, True)
             Next
             Call GetIntegerData(ArchiveString, ArchiveStringCount, intSepType, intData, errNum)
             Call GetIntegerData(ArchiveString, ArchiveStringCount, intSepType, mvarMaxNumConstParams, errNum)

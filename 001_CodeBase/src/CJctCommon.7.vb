@@ -36,7 +36,7 @@ Partial Friend Class CJctCommon
             For i = 1 To mvarNumCostTypeAmounts
                 ArchiveOutput = ArchiveOutput & "," & CDecimalWrite(ToSTR(mvarCostType(i)))
                 ArchiveOutput = ArchiveOutput & "," & CDecimalWrite(ToSTR(mvarCostTypeAmount(i)))
-                ArchiveOutput = ArchiveOutput & "," & Trim(mvarCostTypeDBDesc(i))
+                ArchiveOutput = ArchiveOutput & "," & RemoveFluidComma(mvarCostTypeDBDesc(i), "", True)
 
             Next i
 
