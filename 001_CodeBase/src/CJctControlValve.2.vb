@@ -19,7 +19,7 @@ Partial Friend Class CJctControlValve
 
         With GEGrid
             'first remove any elevation change-it does nothing for these units
-            For i = 0 To .Rows - 1
+            For i = .Rows - 1 To 0 Step -1
                 ' The inlet row is kept and relabelled and the outlet row is dropped, so only one
                 ' elevation row remains.
                 If (.Cell(CellPropertySettings.flexcpText, i, 3) = "Inlet Elevation") Then
@@ -295,5 +295,6 @@ Partial Friend Class CJctControlValve
         mvarNumConstraints = mvarNumConstraints - 1
         ' Preserve keeps slots 0..mvarNumConstraints, so the upper bound stays equal to the count.
         ReDim Preserve mvarConstraintName(mvarNumConstraints)
+        RemoveConstraint = True
     End Function
 End Class
