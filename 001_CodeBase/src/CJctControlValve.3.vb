@@ -664,7 +664,7 @@ Partial Friend Class CJctControlValve
                     PipeIndex = PipeIndexFromTag(JctObj(ParentJctIndex).PipeNumber(DOWNSTREAM_JUNCTION_NODE))
                 End If
                 If PipeIndex <> 0 Then
-                    RhoDown = PipeObj(PipeIndex).OutputRhoStatic(DOWNSTREAM_JUNCTION_NODE) 'factors---could adjust vol flowrate to downstream pressure and temperature
+                    RhoDown = PipeObj(PipeIndex).OutputRhoStatic(UPSTREAM_JUNCTION_NODE) 'factors---could adjust vol flowrate to downstream pressure and temperature
                 End If
             End If
             If RhoDown <= 0 Then
