@@ -309,7 +309,7 @@ Partial Friend Class CJctControlValve
                                     TextOut = TextOut & " outlet"
                                 End If
                                 TextOut = TextOut & vbCrLf & vbTab & "Event Second Location: Pipe " & ToSTR(mvarEventSecondObject(i))
-                                If mvarEventSecondLocation(i) = 0 Then
+                                If mvarEventSecondLocation(i) = 1 Then
                                     TextOut = TextOut & " inlet"
                                 Else
                                     TextOut = TextOut & " outlet"

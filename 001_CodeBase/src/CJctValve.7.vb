@@ -535,9 +535,7 @@ Partial Friend Class CJctValve
                                     TmpStr = TmpStr & " outlet"
                                 End If
                                 TmpStr = TmpStr & vbNewLine & vbTab & "Event Second Location: Pipe " & ToSTR(mvarEventSecondObject(i))
-                                ' Unlike the first location, where 1 prints inlet, here 0 prints
-                                ' inlet.
-                                If mvarEventSecondLocation(i) = 0 Then
+                                If mvarEventSecondLocation(i) = 1 Then
                                     TmpStr = TmpStr & " inlet"
                                 Else
                                     TmpStr = TmpStr & " outlet"

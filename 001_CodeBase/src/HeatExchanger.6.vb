@@ -464,7 +464,7 @@ Partial Friend Class HeatExchanger
                                     ThisString.Append(" outlet")
                                 End If
                                 ThisString.Append(vbCrLf & vbTab & "Event Second Location: Pipe " & ToSTR(mvarEventSecondObject(X)))
-                                If mvarEventSecondLocation(0) = 0 Then
+                                If mvarEventSecondLocation(0) = 1 Then
                                     ThisString.Append(" inlet")
                                 Else
                                     ThisString.Append(" outlet")
