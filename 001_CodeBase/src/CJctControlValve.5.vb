@@ -540,7 +540,7 @@ Partial Friend Class CJctControlValve
                 If ValveType = 3 Then
                     ClipString &= vbTab & "N/A"
                 Else
-                    If mvarOpenPctInfo.NumDataPoints > 0 Then
+                    If Not mvarOpenPctInfo Is Nothing AndAlso mvarOpenPctInfo.NumDataPoints > 0 Then
                         ClipString &= vbTab & "Yes"
                     Else
                         ClipString &= vbTab & "No"
