@@ -173,7 +173,7 @@ Friend Class CJctDeadEnd
                     PrevLineNumber = TmpNumDef
                     Exit For
                 End If
-            ElseIf TmpNumDef = mvarNumPropDefs Then
+            ElseIf TmpNumDef = mvarNumPropDefs And PrevLineNumber >= 0 Then
                 PrevLineNumber = 0
                 DefinedString = ""
             End If
@@ -291,6 +291,8 @@ Friend Class CJctDeadEnd
                 Else
                     ClipString = ClipString & vbTab & "None"
                 End If
+            Case jctdeadendlistItems.jctdeadendlistCostDBDesc
+                ClipString = ClipString & vbTab & Trim(JctCostDBDesc)
         End Select
     End Sub
 
@@ -446,12 +448,12 @@ Friend Class CJctDeadEnd
         If (EXE_Mode) Then On Error Resume Next
 
         TmpString = ""
-        BuildJctTypeData = TmpString
         If Not CustomJctDataOnly Then
             ' Each field is written with a leading comma, in the order ParseJctTypeData reads it.
             TmpString = TmpString & "," & CDecimalWrite(ToSTR(mvarOptimizeFlag))
             TmpString = TmpString & "," & RemoveFluidComma(JctCostDBDesc, "", True)
         End If
+        BuildJctTypeData = TmpString
     End Function
 
     ''' <summary>
@@ -573,7 +575,7 @@ Friend Class CJctDeadEnd
 
         ' Rename elevation row to "Elevation" and remove "Outlet Elevation"
         With GEGrid
-            For Row = 0 To .Rows - 1
+            For Row = .Rows - 1 To 0 Step -1
                 If .Cell(CellPropertySettings.flexcpText, Row, 3) = "Inlet Elevation" Then
                     .TextMatrix(Row, 3) = "Elevation"
                 ElseIf .Cell(CellPropertySettings.flexcpText, Row, 3) = "Outlet Elevation" Then
