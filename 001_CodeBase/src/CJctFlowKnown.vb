@@ -515,7 +515,7 @@ Friend Class CJctFlowKnown
         With GEGrid
             ' The common rows carry separate inlet and outlet elevations. This grid shows one, so
             ' the inlet row is renamed and the outlet row removed.
-            For Row = 0 To .Rows - 1
+            For Row = .Rows - 1 To 0 Step -1
                 If .Cell(CellPropertySettings.flexcpText, Row, 3) = "Inlet Elevation" Then
                     .TextMatrix(Row, 3) = "Elevation"
                 ElseIf .Cell(CellPropertySettings.flexcpText, Row, 3) = "Outlet Elevation" Then
@@ -1098,7 +1098,7 @@ Friend Class CJctFlowKnown
                                 End If
                                 TransientText = TransientText & vbCrLf & vbTab & "Event Second Location: Pipe " & ToSTR(Me.EventSecondObject(j))
 
-                                If (Me.EventSecondLocation(j) = 0) Then
+                                If (Me.EventSecondLocation(j) = 1) Then
                                     TransientText = TransientText & " inlet"
                                 Else
                                     TransientText = TransientText & " outlet"
@@ -1360,7 +1360,7 @@ Friend Class CJctFlowKnown
                     Exit For
                 End If
             Else       ' No more of this status
-                If j = mvarNumPropDefs Then
+                If j = mvarNumPropDefs And PrevLineNumber >= 0 Then
                     PrevLineNumber = 0
                     DefinedString = ""
                 End If
@@ -1590,6 +1590,34 @@ Friend Class CJctFlowKnown
                 Else
                     ClipString = ClipString & vbTab & "None"
                 End If
+
+            Case JCTOBJBUTOPTDB
+                ClipString = ClipString & vbTab & Trim(JctCostDBDesc)
+
+            Case JCTOBJBUTPERIODIC
+                If Periodic <> 0 Then
+                    ClipString = ClipString & vbTab & "Yes"
+                Else
+                    ClipString = ClipString & vbTab & "No"
+                End If
+
+            Case JCTOBJBUTSINE
+                If ChoppedSine <> 0 Then
+                    ClipString = ClipString & vbTab & "Yes"
+                Else
+                    ClipString = ClipString & vbTab & "No"
+                End If
+
+            Case JCTOBJBUTFREQUENCY
+                ClipString = ClipString & vbTab & ToSTR(Frequency)
+
+            Case JCTOBJBUTAMPLITUDE
+                ClipString = ClipString & vbTab & ToSTR(Amplitude)
+                ClipString = ClipString & vbTab & Trim(AmplitudeUnits)
+
+            Case JCTOBJBUTREFERENCEPRESSURE
+                ClipString = ClipString & vbTab & ToSTR(ReferencePressure)
+                ClipString = ClipString & vbTab & Trim(ReferencePressureUnits)
 
         End Select
 
