@@ -509,7 +509,7 @@ Partial Friend Class CJctHeatExch
 
             ' The target must resolve to an existing junction of type 15, and this object must
             ' have a parent. Otherwise nothing is copied.
-            If LinkThermalToHexIndex > 0 And JctObj(LinkThermalToHexIndex).JctType = 15 And ParentJctIndex > 0 Then '=cmplxThermalNode
+            If LinkThermalToHexIndex > 0 AndAlso JctObj(LinkThermalToHexIndex).JctType = 15 AndAlso ParentJctIndex > 0 Then '=cmplxThermalNode
                 ThisJctObj = JctObj(LinkThermalToHexIndex).JHeatExch
 
                 ThisJctObj.HexType = HexType

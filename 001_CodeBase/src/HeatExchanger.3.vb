@@ -535,7 +535,7 @@ Partial Friend Class HeatExchanger
             ' The index is stored even when the checks below fail, so the PrimaryLink test after
             ' this call compares against whatever the lookup returned.
             LinkThermalToHexIndex = JctIndexFromTag(Me.LinkThermalToHexNumber)
-            If (LinkThermalToHexIndex > 0) And (JctObj(LinkThermalToHexIndex).JctType = CodeBase.GlobalDeclarations.JunctionType.kHeatExchanger) And (ParentJctIndex > 0) Then
+            If (LinkThermalToHexIndex > 0) AndAlso (JctObj(LinkThermalToHexIndex).JctType = CodeBase.GlobalDeclarations.JunctionType.kHeatExchanger) AndAlso (ParentJctIndex > 0) Then
                 With JctObj(LinkThermalToHexIndex).JHeatExch
                     .HexType = HexType
                     ' Points the partner back at this exchanger's parent junction number, making
