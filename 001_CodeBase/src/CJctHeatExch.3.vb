@@ -209,7 +209,7 @@ Partial Friend Class CJctHeatExch
 
                 Else  ' If current element not valid, hit the last menu element?
                     ' Reaching the last entry without a match ends the list.
-                    If (ElementNo = mvarNumPropDefs) Then
+                    If (ElementNo = mvarNumPropDefs) And PrevLineNumber >= 0 Then
                         PrevLineNumber = 0
                         DefinedString = ""
                     End If
@@ -408,7 +408,6 @@ Partial Friend Class CJctHeatExch
                         ClipString = ClipString & vbTab & RefDensityUserValue.ToString & vbTab & RefDensityUserUnits
                 End Select
             Case MDParamEnum.JCT_MD_BASE_AREA
-                ' Types 4 and 5 append no fields here.
                 Select Case mvarBaseAreaType
                     Case 2
                         ClipString = ClipString & vbTab & CommonStrings.ToSTR(mvarBaseAreaValue) & vbTab & Trim(mvarBaseAreaUnits)
@@ -418,6 +417,10 @@ Partial Friend Class CJctHeatExch
                         ClipString = ClipString & vbTab & "Upstream Pipe" & vbTab
                     Case 1
                         ClipString = ClipString & vbTab & "Downstream Pipe" & vbTab
+                    Case 4
+                        ClipString = ClipString & vbTab & "Upstream Pipe Reduced" & vbTab
+                    Case 5
+                        ClipString = ClipString & vbTab & "Downstream Pipe Reduced" & vbTab
                 End Select
             ' HeatRate with its units shows under the one of these four quantities the type
             ' specifies (as the exchanger window holds it); the other three are left empty.
@@ -493,6 +496,8 @@ Partial Friend Class CJctHeatExch
                 Else
                     ClipString = ClipString & vbTab & "None"
                 End If
+            Case PI.JunctionAutoSizeCostDB_MDI
+                ClipString = ClipString & vbTab & Trim(JctCostDBDesc)
         End Select
 
     End Sub

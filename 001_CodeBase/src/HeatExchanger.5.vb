@@ -136,6 +136,10 @@ Partial Friend Class HeatExchanger
 							ClipSB.Append(vbTab & "Upstream Pipe" & vbTab)
 						Case 1
 							ClipSB.Append(vbTab & "Downstream Pipe" & vbTab)
+						Case 4
+							ClipSB.Append(vbTab & "Upstream Pipe Reduced" & vbTab)
+						Case 5
+							ClipSB.Append(vbTab & "Downstream Pipe Reduced" & vbTab)
 					End Select
 				End With
 			Case 107 'Heat Rate
