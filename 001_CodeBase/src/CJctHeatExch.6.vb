@@ -386,6 +386,7 @@ Partial Friend Class CJctHeatExch
 				RefDensityType = cls.RefDensityType
 				RefDensityUserValue = cls.RefDensityUserValue
 				RefDensityUserUnits = cls.RefDensityUserUnits
+				LoadFlag = TOldLoadFlag
 				Exit Sub
 			End If
 			

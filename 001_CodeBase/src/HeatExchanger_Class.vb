@@ -78,6 +78,7 @@ Partial Class HeatExchanger
                     RefDensityType = .RefDensityType
                     RefDensityUserValue = .RefDensityUserValue
                     RefDensityUserUnits = .RefDensityUserUnits
+                    LoadFlag = SaveLoadFlag
 
                     Exit Sub
 
