@@ -48,7 +48,7 @@ Partial Friend Class CJctHeatExch
 	''' One slot per data-origin group holds the scenario name that supplied that group; it is
 	''' filled by SetDataOrigin.
 	''' </summary>
-	Private mvarDataOrigin(21) As String
+	Private mvarDataOrigin(29) As String
 	Private mvarDataOriginDisplay(21) As String
 	'UPGRADE_NOTE: Object mvarHexTubeObj may not be destroyed until it is garbage collected. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6E35BFF6-CD74-4B09-9689-3E1A43DF8969"'
 	

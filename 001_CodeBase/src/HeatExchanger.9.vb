@@ -25,7 +25,7 @@ Partial Friend Class HeatExchanger
 	Private mvarEventFirstObjectIndex(1) As Integer
 	Private mvarEventSecondObjectIndex(1) As Integer
 	' variables for data source origin
-	Private mvarDataOrigin(21) As String
+	Private mvarDataOrigin(29) As String
 	Private mvarDataOriginDisplay(21) As String
 
 	''' <summary>
