@@ -41,7 +41,7 @@ Partial Class CJctHeatExch
 
         With GEGrid
             'Revise some text on the Grid
-            For Row = 0 To .Rows - 1
+            For Row = .Rows - 1 To 0 Step -1
                 ' Column 3 holds the row titles. The grid keeps a single elevation for this
                 ' element, so the inlet row is retitled and the outlet row is removed.
                 If .Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpText, Row, 3) = "Inlet Elevation" Then
