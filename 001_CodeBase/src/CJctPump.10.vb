@@ -127,7 +127,7 @@ Partial Friend Class CJctPump
                 mvarPropDefStatus(mvarNumPropDefs) = 1
             End If
             If OUTPUT.IsHeatTransferModeled Then
-                If Not UnitsExist(SubmergedPumpTemperatureUnits) Then
+                If Not UnitsExist(SubmergedPumpTemperatureUnits) Or mvarPropDefStatus(mvarNumPropDefs) = 0 Then
                     JctPropertiesOK = False
                     mvarPropDefStatus(mvarNumPropDefs) = 0
                 Else
