@@ -469,7 +469,7 @@ Partial Friend Class CJctPump
         RDFitType = False
         ' A configuration number of 0 or less leaves the result False.
         If ConfigNumber > 0 Then
-            If PumpConfig(ConfigNumber).CurveFitType = 2 Then
+            If PumpConfig(ConfigNumber).CurveFitType = 2 Or PumpConfig(ConfigNumber).EffCurveFitType = 2 Then
                 RDFitType = True
                 RDSetName = PumpConfig(ConfigNumber).RawDataFileName
                 RDIndex = RawDataManager.GetDataSetIndex(RDSetName) 'dbase index
