@@ -186,7 +186,7 @@ Partial Friend Class CJctPump
             ' pressure rise here.
             Select Case PressureType
                 Case 0
-                    HeadRise = HeadRise / (Density * 0.0069444438888889)
+                    HeadRise = HeadRise * Density * LocalG * 0.0069444438888889
 
             End Select
 
@@ -305,8 +305,8 @@ Partial Friend Class CJctPump
                 SteadyPressureUpstream = PipeObj(JctObj(ParentJctIndex).PipeIndex(1)).OutputPressureStag(2)
                 SteadyPressureDownstream = PipeObj(JctObj(ParentJctIndex).PipeIndex(2)).OutputPressureStag(1)
             Else
-                ' SubmergedPressureSolver still holds the value from the previous run of this
-                ' routine, because it is reset and recalculated only further down.
+                ' SubmergedPressureSolver is recalculated further down, and SteadyPressureUpstream
+                ' is set again from the recalculated value.
                 SteadyPressureUpstream = SubmergedPressureSolver
                 SteadyPressureDownstream = PipeObj(JctObj(ParentJctIndex).PipeIndex(1)).OutputPressureStag(1)
             End If
@@ -348,6 +348,10 @@ Partial Friend Class CJctPump
 
         End If
 
+
+        If SubmergedPump Then
+            SteadyPressureUpstream = SubmergedPressureSolver
+        End If
 
         SteadyPressureRise = SteadyPressureDownstream - SteadyPressureUpstream
 
@@ -879,7 +883,7 @@ Partial Friend Class CJctPump
         Dim InterpolatedValue As Double
         ' With no efficiency table or no power units, the flag 3 value is returned in place of an
         ' efficiency.
-        If mvarMotorEfficiency Is Nothing Or (Not UnitsExist(MotorEfficiency.XUnits)) Then
+        If mvarMotorEfficiency Is Nothing OrElse (Not UnitsExist(MotorEfficiency.XUnits)) Then
             MotorEfficiencyValue = COMMON.GetSpecialOutputFlags(3, False)
         Else
             With MotorEfficiency

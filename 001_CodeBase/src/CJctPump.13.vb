@@ -116,7 +116,7 @@ Partial Friend Class CJctPump
 		
 		' If there is no VFD data set or its X units are unknown, special output flag 3 is
 		' returned in place of an efficiency.
-		If mvarVFDEfficiency Is Nothing Or UnitsExist(Me.VFDEfficiency.XUnits) = False Then
+		If mvarVFDEfficiency Is Nothing OrElse UnitsExist(Me.VFDEfficiency.XUnits) = False Then
 			CalcVFDEfficiency = GetSpecialOutputFlags(3, False)
 		Else
 			With Me.VFDEfficiency
