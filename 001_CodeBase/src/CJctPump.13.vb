@@ -278,7 +278,7 @@ Partial Friend Class CJctPump
 				End If
 				If LocalPipeIndex <> 0 Then
 
-					J2Density = PipeObj(LocalPipeIndex).OutputRhoStatic(2)
+					J2Density = PipeObj(LocalPipeIndex).OutputRhoStatic(1)
 				End If
 			End If
 
@@ -404,7 +404,7 @@ Partial Friend Class CJctPump
 							Case 1
 								sngCalcedH = .YValueSolverUnits(intCurrentYPtr, intXPtr) * Me.getDensity(0) / GetCurveRefDensity
 							Case 0
-								sngCalcedH = .YValueSolverUnits(intCurrentYPtr, intXPtr) * sngCalcedEff
+								sngCalcedH = .YValueSolverUnits(intCurrentYPtr, intXPtr)
 						End Select
 
 						sngCalcedH = sngCalcedH * NewSpeed ^ 2 * NewImpellerRatio ^ 2
