@@ -420,13 +420,16 @@ Partial Friend Class CJctPump
                                 ' source in "Percent" is always copied.
                                 If GridValue <> .TransientData(0).YUnits(1) And UnitsExist(GridValue) And (.TransientData(0).YUnits(1) <> "Percent") Then
 
-                                    ' Three lines go to the parent junction's error array.
+                                    ' Three lines go to the parent junction's error array when
+                                    ' there is a parent junction.
                                     ' Nothing is copied for this row.
-                                    Call JctObj(ParentJctIndex).AddStringToErrorArray("Junction J" & ToSTR(JctObj(ParentJctIndex).Number) & " - New transient data units (" & .TransientData(0).YUnits(1) & ") do not match original Pump control units (" & GridValue & ").")
+                                    If ParentJctIndex > 0 Then
+                                        Call JctObj(ParentJctIndex).AddStringToErrorArray("Junction J" & ToSTR(JctObj(ParentJctIndex).Number) & " - New transient data units (" & .TransientData(0).YUnits(1) & ") do not match original Pump control units (" & GridValue & ").")
 
-                                    Call JctObj(ParentJctIndex).AddStringToErrorArray("  -- Set the transient data units for J" & ToSTR(JctObj(ParentJctIndex).Number) & " by selecting the correct Pump control units")
+                                        Call JctObj(ParentJctIndex).AddStringToErrorArray("  -- Set the transient data units for J" & ToSTR(JctObj(ParentJctIndex).Number) & " by selecting the correct Pump control units")
 
-                                    Call JctObj(ParentJctIndex).AddStringToErrorArray("  -- on the Pump Model or Variable Speed tabs, or by applying changes to the J" & ToSTR(JctObj(ParentJctIndex).Number) & " Pump control data.")
+                                        Call JctObj(ParentJctIndex).AddStringToErrorArray("  -- on the Pump Model or Variable Speed tabs, or by applying changes to the J" & ToSTR(JctObj(ParentJctIndex).Number) & " Pump control data.")
+                                    End If
 
                                     ' Marks that a problem was reported; this becomes the
                                     ' return value.
