@@ -18,7 +18,7 @@ Partial Friend Class CJctPump
             ' Rows already in the grid are matched on their column 3 text. Inlet Elevation is
             ' relabelled to plain Elevation, and the Outlet Elevation row is removed so only one
             ' elevation is listed.
-            For i = 0 To .Rows - 1
+            For i = .Rows - 1 To 0 Step -1
                 If .Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpText, i, 3) = "Inlet Elevation" Then
                     .TextMatrix(i, 3) = "Elevation"
                 ElseIf .Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpText, i, 3) = "Outlet Elevation" Then
