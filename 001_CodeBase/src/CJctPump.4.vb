@@ -43,6 +43,9 @@ Partial Friend Class CJctPump
                 ElseIf PumpType = 5 Then
                     ClipString = ClipString & vbTab & ToSTR(DesignFlowHead)
                     ClipString = ClipString & vbTab
+                    If SlurryMode() = GlobalMod.slurrymodeEnum.slurrymodeSettling Then
+                        ClipString = ClipString & vbTab
+                    End If
                 Else
                     ClipString = ClipString & vbTab & vbTab
                     If SlurryMode() = GlobalMod.slurrymodeEnum.slurrymodeSettling Then
