@@ -357,6 +357,7 @@ Partial Friend Class CJctPump
             GetStringData(DataString, IPos, SepType, AORFlowUnits, ErrFlag, True)
             GetSingleData(DataString, IPos, SepType, MinPumpSpeed, ErrFlag)
             GetStringData(DataString, IPos, SepType, PipingGroup, ErrFlag, True)
+            PipingGroup = AddFluidComma(PipingGroup, True)
         End If
 
         'Without a transient model there is no transient data

@@ -620,7 +620,7 @@ Partial Friend Class CJctPump
             tmpString = tmpString & "," & CDecimalWrite(ToSTR(AORHighFlowMinSpeed))
             tmpString = tmpString & "," & Trim(AORFlowUnits)
             tmpString = tmpString & "," & CDecimalWrite(ToSTR(MinPumpSpeed))
-            tmpString = tmpString & "," & PipingGroup
+            tmpString = tmpString & "," & RemoveFluidComma(PipingGroup, "", True)
 
             BuildJctTypeData = tmpString
 			
