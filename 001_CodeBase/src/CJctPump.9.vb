@@ -330,7 +330,7 @@ Partial Friend Class CJctPump
                 If TypeFlag = 2 And Me.MinPumpSpeed > 0 Then
                     NumItems = NumItems + 1
                     PopUpFlags(NumItems) = 181
-                    If Me.Speed > 0 Then
+                    If Me.MinPumpSpeed > 0 Then
                         PopUpText(NumItems) = "Minimum Speed= " & CommonStrings.ToSTR(100 * Me.MinPumpSpeed) & "%"
                     Else
                         PopUpText(NumItems) = "Minimum Speed= " & NoneString
