@@ -956,6 +956,10 @@ Partial Friend Class CJctPump
 		If EXE_Mode Then On Error Resume Next
 		Dim I As Integer
 		
+		If ConstraintName <> "" Then
+			If Not FindConstraint(ConstraintName, ConstraintIndex) Then Exit Function
+		End If
+		
 		' Every constraint after the removed one moves down one place, so any index held for a
 		' later constraint must be reduced by one.
 		If ConstraintIndex < mvarNumConstraints Then
@@ -964,10 +968,11 @@ Partial Friend Class CJctPump
 			Next 
 		End If
 		
-		mvarConstraintName(I) = ""
+		mvarConstraintName(mvarNumConstraints) = ""
 		mvarNumConstraints = mvarNumConstraints - 1
 		' ReDim Preserve shrinks the array to the new count while keeping its remaining names.
 		ReDim Preserve mvarConstraintName(mvarNumConstraints)
+		RemoveConstraint = True
 		
 	End Function
 	Public Function GetSpeedRatio() As Single
