@@ -569,6 +569,7 @@ Partial Friend Class CJctReliefValve
 			End If
         Next
 		
+        SlotNumber = 2154
         CompareVariableDataString(ActionType, 1, SlotNumber, 4, BuildJctTypeScenarioData, ValveTypePosition, IPos, ScenarioString, ValveStringPosition, ParentPos, ParentString, SepType, JctTypeDataSource, ScenarioName, DefaultDataToUse, False, -999)
 		
         'Cv vs % open data but must be in transient and bypass mode now
