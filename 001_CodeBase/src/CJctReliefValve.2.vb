@@ -68,13 +68,13 @@ Partial Friend Class CJctReliefValve
 
             'change the inlet elevation row to elevation and remove the outlet elevation row
 
-            For i = 0 To .Rows - 1
+            For i = .Rows - 1 To 0 Step -1
                 ' Column 3 holds the row label and the match is on the exact text.
                 If .Cell(CellPropertySettings.flexcpText, i, 3) = "Inlet Elevation" Then
                     .TextMatrix(i, 3) = "Elevation"
                 ElseIf .Cell(CellPropertySettings.flexcpText, i, 3) = "Outlet Elevation" Then
-                    ' RemoveItem shifts later rows up by one, so the row that moves into index
-                    ' i is not tested on this pass.
+                    ' RemoveItem shifts later rows up by one; those rows were already tested
+                    ' on earlier passes.
                     .RemoveItem(i)
                 End If
             Next
