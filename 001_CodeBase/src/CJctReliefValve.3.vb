@@ -116,10 +116,10 @@ Partial Class CJctReliefValve
 						' Rate limits apply only to variable opening or closing types. For any
 						' other type, the flag copied at the end of this case is False.
 						If Me.OpeningType <> jctreliefvalveopeningEnum.jctreliefvalveopeningvariable Then
-							SourceJRV.ApplyOpeningRate = False
+							Me.ApplyOpeningRate = False
 						End If
 						If Me.ClosingType <> jctreliefvalveclosingEnum.jctreliefvalveclosingvariable Then
-							SourceJRV.ApplyClosingRate = False
+							Me.ApplyClosingRate = False
 						End If
 						Me.NumberofRateDataPoints = SourceJRV.NumberofRateDataPoints 'm/be can be var
 						' ReDim without Preserve discards the old tables. The arrays are used
@@ -134,8 +134,8 @@ Partial Class CJctReliefValve
 							Me.MaxUserClosingRate(i) = SourceJRV.MaxUserClosingRate(i)
 							Me.MaxUserOpeningRate(i) = SourceJRV.MaxUserOpeningRate(i)
 						Next i
-						Me.ApplyClosingRate = SourceJRV.ApplyClosingRate
-						Me.ApplyOpeningRate = SourceJRV.ApplyOpeningRate
+						If Me.ClosingType = jctreliefvalveclosingEnum.jctreliefvalveclosingvariable Then Me.ApplyClosingRate = SourceJRV.ApplyClosingRate
+						If Me.OpeningType = jctreliefvalveopeningEnum.jctreliefvalveopeningvariable Then Me.ApplyOpeningRate = SourceJRV.ApplyOpeningRate
 					' Any of these six rows copies the whole loss-model group, so ticking one of
 					' them copies all of them.
 					Case jctreliefvalvelistItems.jctreliefvalvelistLossType, jctreliefvalvelistItems.jctreliefvalvelistLossValue, jctreliefvalvelistItems.jctreliefvalvelistRefDensity, jctreliefvalvelistItems.jctreliefvalvelistVariableDataType, jctreliefvalvelistItems.jctreliefvalvelistClosingType, jctreliefvalvelistItems.jctreliefvalvelistOpeningType
@@ -420,6 +420,7 @@ SkipCloseTransientDataCopy:
 		mvarConstraintName(i) = ""
 		mvarNumConstraints = mvarNumConstraints - 1
 		ReDim Preserve mvarConstraintName(mvarNumConstraints)
+		RemoveConstraint = True
 		
 	End Function
 	
