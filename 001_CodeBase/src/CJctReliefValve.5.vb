@@ -362,7 +362,7 @@ error_exit:
                     PrevLineNumber = I
                     Exit For
                 End If
-            ElseIf I = mvarNumPropDefs Then
+            ElseIf I = mvarNumPropDefs AndAlso PrevLineNumber >= 0 Then
                 PrevLineNumber = 0
                 DefinedString = ""
             End If
