@@ -144,9 +144,9 @@ Partial Friend Class CJctReliefValve
                 Else
                     ClipString &= vbTab & vbTab
                 End If
-            ' With remote sensing on, this writes Yes, setpoint, units and pipe. A location cell
-            ' follows only when RemoteLocationType is 1 or 2. With it off, eight fixed placeholder
-            ' cells are written.
+            ' Five cells in either case, one per header column (LoadJctTypeMDHeader): with remote
+            ' sensing on Yes, setpoint, units, pipe and location, the location cell empty unless
+            ' RemoteLocationType is 1 or 2; with it off fixed placeholders.
             Case 130
                 If UseRemoteSensing = True Then
                     ClipString &= vbTab & "Yes"
@@ -160,11 +160,10 @@ Partial Friend Class CJctReliefValve
                             ClipString &= vbTab & "Inlet"
                         Case 2
                             ClipString &= vbTab & "Outlet"
+                        Case Else
+                            ClipString &= vbTab
                     End Select
                 Else
-                    ClipString &= vbTab & "No"
-                    ClipString &= vbTab & "N/A"
-                    ClipString &= vbTab & "N/A"
                     ClipString &= vbTab & "No"
                     ClipString &= vbTab & "N/A"
                     ClipString &= vbTab & "N/A"
@@ -376,6 +375,9 @@ Partial Friend Class CJctReliefValve
                 Else
                     ClipString &= vbTab & "None"
                 End If
+
+            Case 114
+                ClipString &= vbTab & Trim(JctCostDBDesc)
 
             Case 113
                 If mvarNumConstraints = 0 Then
