@@ -72,6 +72,7 @@ Partial Friend Class CJctReliefValve
            'Read all the independent variables for a given data type
            GetIntegerData((DataString), IPos, SepType, ValveType, ErrFlag)
            GetIntegerData((DataString), IPos, SepType, LossType, ErrFlag)
+           Dim StoredLossType As Integer = LossType
            ' Older loss-type codes are remapped first, before any later test of LossType: 5
            ' becomes lptZETA and 8 becomes 7.
            If LossType = 5 Then
@@ -126,10 +127,10 @@ Partial Friend Class CJctReliefValve
                    ' attempted and crack pressure is zeroed.
                    If UnitsExist(CrackPressureUnits) Then
                        If CrackPressureType = ptPRESSURE Then
-                           CrackPressure = Convert_From_psid(CrackPressureUnits) * (CrackPressure * Convert_To_psid(CrackPressureUnits) - BackPressure * Convert_To_psid(BackPressureUnits))
+                           CrackPressure = Convert_From_psid(ParameterData.PreferredUnits(11)) * (CrackPressure * Convert_To_psid(CrackPressureUnits) - BackPressure * Convert_To_psid(BackPressureUnits))
                            CrackPressureUnits = ParameterData.PreferredUnits(11)
                        Else
-                           CrackPressure = Convert_From_Feet(CrackPressureUnits) * (CrackPressure * Convert_To_Feet(CrackPressureUnits) - BackPressure * Convert_To_Feet(BackPressureUnits))
+                           CrackPressure = Convert_From_Feet(ParameterData.PreferredUnits(0)) * (CrackPressure * Convert_To_Feet(CrackPressureUnits) - BackPressure * Convert_To_Feet(BackPressureUnits))
                            CrackPressureUnits = ParameterData.PreferredUnits(0)
                        End If
                    Else
@@ -281,7 +282,7 @@ Partial Friend Class CJctReliefValve
                End If
 
 
-               If LossType = 5 Then
+               If StoredLossType = 5 Then
                    VariableDataType = 1
                    OpeningType = ocZETA_PRESSURE
                    ClosingType = ocZETA_PRESSURE
