@@ -408,7 +408,7 @@ Friend Class CJctSeparator
                     PrevLineNumber = ArrayIndex
                     Exit For
                 End If
-            ElseIf ArrayIndex = mvarNumPropDefs Then
+            ElseIf ArrayIndex = mvarNumPropDefs And PrevLineNumber >= 0 Then
                 PrevLineNumber = 0
                 DefinedString = ""
             End If
@@ -547,6 +547,7 @@ Friend Class CJctSeparator
                     ClipString = ClipString & vbTab & "Internal"
                 End If
             Case 104
+                ClipString = ClipString & vbTab & CStr(mvarNumSpecies)
             Case 103
                 ' A tab is appended even without units so later columns stay aligned.
                 If UnitsExist(FlowrateUnits) Then
@@ -632,7 +633,7 @@ Friend Class CJctSeparator
 
         With GEGrid
             'Here, we fix some previoiusly saved stuff
-            For LocalRow = 0 To .Rows - 1
+            For LocalRow = .Rows - 1 To 0 Step -1
                 ' Rows with the old "Inlet Elevation" label are relabelled, and "Outlet Elevation"
                 ' rows are dropped.
                 If .Cell(CellPropertySettings.flexcpText, LocalRow, 3, 0, 0) = "Inlet Elevation" Then
