@@ -370,8 +370,8 @@ Partial Friend Class CJctControlValve
                     StartTime = TransientControl.StartTimeSeconds * GetConversionFactor(UNITS_TIME, "seconds", ParameterData.PreferredUnits(UNITS_TIME))
                     ' The note is added only when the first X value of the data differs from a
                     ' nonzero simulation start time.
-                    If StartTime <> Me.TransientData(0).XValue(0) And StartTime <> 0 Then
-                        ErrorMessage = ErrorMessage & vbCrLf & "Note: The junction transient start time (" & Me.TransientData(0).XValue(0).ToString & " " & ParameterData.PreferredUnits(UNITS_TIME) & ") is different than simulation start time (" & StartTime.ToString & " " & ParameterData.PreferredUnits(UNITS_TIME) & ")."
+                    If StartTime <> Me.TransientData(0).XValue(1) And StartTime <> 0 Then
+                        ErrorMessage = ErrorMessage & vbCrLf & "Note: The junction transient start time (" & Me.TransientData(0).XValue(1).ToString & " " & ParameterData.PreferredUnits(UNITS_TIME) & ") is different than simulation start time (" & StartTime.ToString & " " & ParameterData.PreferredUnits(UNITS_TIME) & ")."
                     End If
                 End If
             Else
@@ -428,8 +428,8 @@ Partial Friend Class CJctControlValve
                     ErrorMessage = "Inconsistent input." & vbCrLf & vbCrLf & ErrorMessage
                     If Me.AbsoluteTime = ABSOLUTE_TIME Then
                         StartTime = TransientControl.StartTimeSeconds * GetConversionFactor(UNITS_TIME, "seconds", ParameterData.PreferredUnits(UNITS_TIME))
-                        If StartTime <> Me.TransientData(0).XValue(0) And StartTime <> 0 Then
-                            ErrorMessage = ErrorMessage & vbCrLf & "Note: The junction transient start time (" & Me.TransientData(0).XValue(0).ToString & " " & ParameterData.PreferredUnits(UNITS_TIME) & ") is different than simulation start time (" & StartTime.ToString & " " & ParameterData.PreferredUnits(UNITS_TIME) & ")."
+                        If StartTime <> Me.TransientData(0).XValue(1) And StartTime <> 0 Then
+                            ErrorMessage = ErrorMessage & vbCrLf & "Note: The junction transient start time (" & Me.TransientData(0).XValue(1).ToString & " " & ParameterData.PreferredUnits(UNITS_TIME) & ") is different than simulation start time (" & StartTime.ToString & " " & ParameterData.PreferredUnits(UNITS_TIME) & ")."
                         End If
                     End If
                 Else

@@ -924,10 +924,10 @@ Friend Class CJctFlowKnown
             ' nonzero and differs from the first X value of the first data set.
             If Me.AbsoluteTime = 0 Then
                 TransientFlow = COMPDATA.TransientControl.StartTimeSeconds * GetConversionFactor(UNIT_TIME, "seconds", COMPDATA.ParameterData.PreferredUnits(UNIT_TIME))
-                If TransientFlow <> Me.TransientData(0).XValue(0) And TransientFlow <> 0 Then
+                If TransientFlow <> Me.TransientData(0).XValue(1) And TransientFlow <> 0 Then
 
                     ErrorMessage = ErrorMessage & vbCrLf & "Note: The junction transient start time (" & _
-                    Me.TransientData(0).XValue(0).ToString & " " & COMPDATA.ParameterData.PreferredUnits(UNIT_TIME) & _
+                    Me.TransientData(0).XValue(1).ToString & " " & COMPDATA.ParameterData.PreferredUnits(UNIT_TIME) & _
                     ") is different than simulation start time (" & _
                     TransientFlow.ToString & " " & COMPDATA.ParameterData.PreferredUnits(UNIT_TIME) & ")."
                 End If

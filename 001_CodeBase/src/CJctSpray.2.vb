@@ -203,20 +203,20 @@ Partial Friend Class CJctSpray
                         Select Case PIPEMod.EventParameterType(mvarEventParameter(i))
                             Case -1
                                 TransientLine = TransientLine & vbCrLf & vbTab & "Event Location: Pipe " & CStr(mvarEventFirstObject(i))
-                                If mvarEventFirstLocation(0) = 1 Then
+                                If mvarEventFirstLocation(i) = 1 Then
                                     TransientLine = TransientLine & " inlet"
                                 Else
                                     TransientLine = TransientLine & " outlet"
                                 End If
                             Case -2
                                 TransientLine = TransientLine & vbCrLf & vbTab & "Event First Location: Pipe " & CStr(mvarEventFirstObject(i))
-                                If mvarEventFirstLocation(0) = 1 Then
+                                If mvarEventFirstLocation(i) = 1 Then
                                     TransientLine = TransientLine & " inlet"
                                 Else
                                     TransientLine = TransientLine & " outlet"
                                 End If
                                 TransientLine = TransientLine & vbCrLf & vbTab & "Event Second Location: Pipe " & CStr(mvarEventSecondObject(i))
-                                If mvarEventSecondLocation(0) = 0 Then
+                                If mvarEventSecondLocation(i) = 1 Then
                                     TransientLine = TransientLine & " inlet"
                                 Else
                                     TransientLine = TransientLine & " outlet"
@@ -604,8 +604,8 @@ Partial Friend Class CJctSpray
                     InitialTransientState = COMPDATA.TransientControl.StartTimeSeconds * UNITS.GetConversionFactor(24, "seconds", COMPDATA.ParameterData.PreferredUnits(24))
                     ' This note is added only when the simulation start time is nonzero and
                     ' differs from the table's start.
-                    If InitialTransientState <> mvarTransientData(0).XValue(0) And InitialTransientState <> 0.0# Then
-                        ErrorMessage = ErrorMessage & vbCrLf & "Note: The junction transient start time (" & mvarTransientData(0).XValue(0).ToString() & " " & COMPDATA.ParameterData.PreferredUnits(24) & ") is different than simulation start time (" & InitialTransientState.ToString() & " " & COMPDATA.ParameterData.PreferredUnits(24) & ")."
+                    If InitialTransientState <> mvarTransientData(0).XValue(1) And InitialTransientState <> 0.0# Then
+                        ErrorMessage = ErrorMessage & vbCrLf & "Note: The junction transient start time (" & mvarTransientData(0).XValue(1).ToString() & " " & COMPDATA.ParameterData.PreferredUnits(24) & ") is different than simulation start time (" & InitialTransientState.ToString() & " " & COMPDATA.ParameterData.PreferredUnits(24) & ")."
                     End If
                 End If
 

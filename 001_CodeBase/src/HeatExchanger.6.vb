@@ -451,20 +451,20 @@ Partial Friend Class HeatExchanger
                         Select Case EventParameterType(mvarEventParameter(X))
                             Case -1     ' Pipe Inlet or Outlet
                                 ThisString.Append(vbCrLf & vbTab & "Event Location: Pipe " & ToSTR(mvarEventFirstObject(X)))
-                                If mvarEventFirstLocation(0) = 1 Then
+                                If mvarEventFirstLocation(X) = 1 Then
                                     ThisString.Append(" inlet")
                                 Else
                                     ThisString.Append(" outlet")
                                 End If
                             Case -2     ' Pipe decoupling (internode)
                                 ThisString.Append(vbCrLf & vbTab & "Event First Location: Pipe " & ToSTR(mvarEventFirstObject(X)))
-                                If mvarEventFirstLocation(0) = 1 Then
+                                If mvarEventFirstLocation(X) = 1 Then
                                     ThisString.Append(" inlet")
                                 Else
                                     ThisString.Append(" outlet")
                                 End If
                                 ThisString.Append(vbCrLf & vbTab & "Event Second Location: Pipe " & ToSTR(mvarEventSecondObject(X)))
-                                If mvarEventSecondLocation(0) = 1 Then
+                                If mvarEventSecondLocation(X) = 1 Then
                                     ThisString.Append(" inlet")
                                 Else
                                     ThisString.Append(" outlet")
