@@ -383,7 +383,7 @@ Partial Friend Class CJctSpray
         'in the parent junction
         'orig data was stored in order from pipe object to data, we are providing a reverse
         'index to find the correct data
-        If Not EXE_Mode Then On Error Resume Next
+        If EXE_Mode Then On Error Resume Next
         '
         Dim I As Integer
         Dim J As Integer
