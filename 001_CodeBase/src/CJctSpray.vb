@@ -63,7 +63,7 @@ Partial Friend Class CJctSpray
 			Dim IDummyRow As Integer
 			' The spray junction shows a single elevation: the inlet row is relabelled and the
 			' outlet row removed.
-			For IDummyRow = 0 To .Rows - 1
+			For IDummyRow = .Rows - 1 To 0 Step -1
 				If .Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpText, IDummyRow, 3) = "Inlet Elevation" Then
 					.TextMatrix(IDummyRow, 3) = "Elevation"
 				ElseIf .Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpText, IDummyRow, 3) = "Outlet Elevation" Then 
@@ -413,6 +413,7 @@ Partial Friend Class CJctSpray
         ' and resizes to 0..2, so the count drops to 2. When ConstraintIndex is the last one, the
         ' shift is skipped and this ReDim Preserve alone drops the last name.
         ReDim Preserve mvarConstraintName(mvarNumConstraints)
+        RemoveConstraint = True
 
     End Function
 
