@@ -168,6 +168,8 @@ Partial Friend Class CJctTank
                 Else
                     ClipString = ClipString & vbTab & "None"
                 End If
+            Case 113
+                ClipString = ClipString & vbTab & Trim(JctCostDBDesc)
         End Select
 
     End Sub
@@ -524,6 +526,11 @@ Partial Friend Class CJctTank
             ClearAllTransientData(1, False)
             mvarTransientData(1).ParseDataSetData(DataString, IPos, True)
 
+            GetSingleData(DataString, IPos, SepType, PressureMax, ErrFlag)
+            GetStringData(DataString, IPos, SepType, PressureMaxUnits, ErrFlag, True)
+            GetSingleData(DataString, IPos, SepType, PressureMin, ErrFlag)
+            GetStringData(DataString, IPos, SepType, PressureMinUnits, ErrFlag, True)
+
             ' Once parsed, the Y units of each non-empty transient set follow the tank's own
             ' units. Example: TankType 0 with TransientModel 1 takes LiquidElevationUnits, while
             ' TankType 1 always takes SurfacePressureUnits. Empty sets keep "None".
@@ -548,13 +555,6 @@ Partial Friend Class CJctTank
                     If mvarTransientData(1).NumDataPoints > 0 Then mvarTransientData(1).YUnits(1) = PressureMaxUnits
             End Select
 
-        End If
-
-        If Not CustomJctDataOnly Then
-            GetSingleData(DataString, IPos, SepType, PressureMax, ErrFlag)
-            GetStringData(DataString, IPos, SepType, PressureMaxUnits, ErrFlag, True)
-            GetSingleData(DataString, IPos, SepType, PressureMin, ErrFlag)
-            GetStringData(DataString, IPos, SepType, PressureMinUnits, ErrFlag, True)
         End If
 
         'For version 5 import with RENVEVIA Fathom also some conversions might be useful
