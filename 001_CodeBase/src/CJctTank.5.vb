@@ -23,7 +23,7 @@ Partial Friend Class CJctTank
         With GEGrid
             ' A tank has a single elevation, so the common inlet row is relabelled "Elevation" and
             ' the outlet row is dropped.
-            For I = 0 To .Rows - 1
+            For I = .Rows - 1 To 0 Step -1
                 If .Cell(CellPropertySettings.flexcpText, I, 3) = "Inlet Elevation" Then .TextMatrix(I, 3) = "Elevation"
                 If .Cell(CellPropertySettings.flexcpText, I, 3) = "Outlet Elevation" Then .RemoveItem(I)
             Next I
