@@ -397,8 +397,8 @@ Partial Friend Class CJctTank
                     TransientStartTimeSeconds = COMPDATA.TransientControl.StartTimeSeconds * UNITS.GetConversionFactor(ElemParams.Time, "seconds", COMPDATA.ParameterData.PreferredUnits(ElemParams.Time))
                     ' The note is added only when the simulation start is nonzero and differs from
                     ' the first X value of the first section.
-                    If TransientStartTimeSeconds <> TransientData(0).XValue(0) And TransientStartTimeSeconds <> 0 Then
-                        ErrorMessage = ErrorMessage & vbCrLf & "Note: The junction transient start time (" & TransientData(0).XValue(0).ToString() & " " & COMPDATA.ParameterData.PreferredUnits(ElemParams.Time) & ") is different than simulation start time (" & TransientStartTimeSeconds.ToString() & " " & COMPDATA.ParameterData.PreferredUnits(ElemParams.Time) & ")."
+                    If TransientStartTimeSeconds <> TransientData(0).XValue(1) And TransientStartTimeSeconds <> 0 Then
+                        ErrorMessage = ErrorMessage & vbCrLf & "Note: The junction transient start time (" & TransientData(0).XValue(1).ToString() & " " & COMPDATA.ParameterData.PreferredUnits(ElemParams.Time) & ") is different than simulation start time (" & TransientStartTimeSeconds.ToString() & " " & COMPDATA.ParameterData.PreferredUnits(ElemParams.Time) & ")."
                     End If
                 End If
 
@@ -501,7 +501,7 @@ Partial Friend Class CJctTank
                                     tmpString = tmpString & " outlet"
                                 End If
                                 tmpString = tmpString & vbCrLf & vbTab & "Event Second Location: Pipe " & ToSTR(mvarEventSecondObject(SectionIndex))
-                                If mvarEventSecondLocation(SectionIndex) = 0 Then
+                                If mvarEventSecondLocation(SectionIndex) = 1 Then
                                     tmpString = tmpString & " inlet"
                                 Else
                                     tmpString = tmpString & " outlet"
