@@ -147,7 +147,7 @@ Friend Class CJctTeeWye
 		With GEGrid
 			' Rows already added by the common section are adjusted so the tee shows one elevation
 			' row.
-			For I = 0 To .Rows - 1
+			For I = .Rows - 1 To 0 Step -1
 				If .Cell(CellPropertySettings.flexcpText, I, 3) = "Inlet Elevation" Then
 					.TextMatrix(I, 3) = "Elevation"
 				ElseIf .Cell(CellPropertySettings.flexcpText, I, 3) = "Outlet Elevation" Then
@@ -513,6 +513,8 @@ Friend Class CJctTeeWye
 					Case COMPDATA.TransTeeOptEnum.transteeNone : ClipString = ClipString & vbTab & "Calculated" & vbTab
 					Case COMPDATA.TransTeeOptEnum.transteeLimitK : ClipString = ClipString & vbTab & "Limited" & vbTab & MaxKValue.ToString
 					Case COMPDATA.TransTeeOptEnum.transteeKeepSteady : ClipString = ClipString & vbTab & "Keep Steady-State" & vbTab
+					Case COMPDATA.TransTeeOptEnum.transteeKFactorAvg : ClipString = ClipString & vbTab & "K-Factor Average" & vbTab
+					Case COMPDATA.TransTeeOptEnum.transteeFlowAvg : ClipString = ClipString & vbTab & "Flow Average" & vbTab
 				End Select
 			Case CInt(jctteewyelistItems.jctteewyelistOptFlag)
 				If mvarOptimizeFlag = COMPDATA.OptimizeType.optimizeAdjustment Then
@@ -524,6 +526,7 @@ Friend Class CJctTeeWye
 				Else
 					ClipString = ClipString & vbTab & "None"
 				End If
+			Case CInt(jctteewyelistItems.jctteewyelistCostDBDesc) : ClipString = ClipString & vbTab & JctCostDBDesc
 		End Select
 		
 	End Sub
@@ -1482,7 +1485,7 @@ Friend Class CJctTeeWye
 	Public Function GetAvgFlowSplitFlow(ByVal PipeIndex As Integer, ByVal TempFlow As Double) As Double
 		' Return the average flow or the flow depending on the choice made by the user.
 		Dim I, Pipe As Integer
-		Dim SumFlow As Single
+		Dim SumFlow As Double
 		Select Case TransKFactorCalcType
 			Case COMPDATA.TransTeeOptEnum.transteeFlowAvg
 				' Calculate the average
