@@ -34,7 +34,7 @@ Partial Friend Class CJctValve
         ' A valve shows a single elevation, so the common "Inlet Elevation" label is shortened to
         ' "Elevation" and any "Outlet Elevation" row is dropped from the grid before the valve
         ' rows are added.
-        For I = 0 To GEGrid.Rows - 1
+        For I = GEGrid.Rows - 1 To 0 Step -1
             'If the user updated this grid once then due to
             ' Arrow version 5.1.1, the label of the "Display/Input Variables"
             'was updated in the UpdateRows there is no need to go through all this code
@@ -160,7 +160,7 @@ Partial Friend Class CJctValve
                         If mvarUserLossValue = -1.0# Then   'result is what is displayed
                             bRowOK = AddGEGridRow(GEGrid, "Equivalent Length (Modified)", TempStr, 0, 103, "")
                         Else    'mvarUserLossValue is the value specified
-                            bRowOK = AddGEGridRow(GEGrid, "Equivalent Length (Modified)", ToSTR(mvarUserLossValue2), 0, 103, "")
+                            bRowOK = AddGEGridRow(GEGrid, "Equivalent Length (Modified)", ToSTR(mvarUserLossValue), 0, 103, "")
                         End If
                     Else
                         bRowOK = AddGEGridRow(GEGrid, "Equivalent Length Loss Type", JUNCTION.EquivLengthLossTypeText_Valves(EquivLengthLossType), 0, 137, "")
