@@ -587,6 +587,7 @@ Partial Friend Class CJctCheckValve
         ' 1-based layout. For example, with 3 names, removing index 2 moves name 3 into slot 2 and
         ' shrinks the bound to 2.
         ReDim Preserve mvarConstraintName(mvarNumConstraints)
+        RemoveConstraint = True
 
     End Function
 

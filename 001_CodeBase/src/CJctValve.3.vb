@@ -69,6 +69,7 @@ Partial Friend Class CJctValve
         mvarConstraintName(Index) = ""
         mvarNumConstraints = mvarNumConstraints - 1
         ReDim Preserve mvarConstraintName(mvarNumConstraints)
+        RemoveConstraint = True
     End Function
     Public Sub TransferSolverValuesToUser(ByRef solverValueType As solverValueTypeEnum, Optional ByRef GSCParameter As Integer = 0, _
                                          Optional ByRef ResetFlag As Boolean = False)

@@ -715,6 +715,7 @@ Partial Friend Class CPipe
         mvarConstraintName(i) = ""
         mvarNumConstraints = mvarNumConstraints - 1
         ReDim Preserve mvarConstraintName(mvarNumConstraints)
+        RemoveConstraint = True
 
     End Function
 
