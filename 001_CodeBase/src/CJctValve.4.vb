@@ -339,7 +339,7 @@ Partial Friend Class CJctValve
 					PrevLineNumber = I
 					Exit For
 				End If
-			ElseIf I = mvarNumPropDefs Then 
+			ElseIf I = mvarNumPropDefs And PrevLineNumber >= 0 Then 
 				PrevLineNumber = 0
 				DefinedString = ""
 			End If
@@ -877,6 +877,9 @@ Partial Friend Class CJctValve
                     Next
                     ClipString = ClipString & vbTab & clipstr
                 End If
+
+            Case eMDVI.VlvType
+                ClipString = ClipString & vbTab & Trim(JctCostDBDesc)
 
         End Select
 
