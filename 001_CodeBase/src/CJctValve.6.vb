@@ -51,8 +51,6 @@ Partial Friend Class CJctValve
 
                 Case alternateLossMethodEnum.alternateLossMethodEquivLength_Metric, alternateLossMethodEnum.alternateLossMethodEquivLength_English
                     InsertLineNum = InsertLineNum + 1
-                    .AFTListInsert(InsertLineNum, "Loss Factor", 103)
-                    InsertLineNum = InsertLineNum + 1
                     .AFTListInsert(InsertLineNum, "Adjusted Loss Factor", 135)
                     InsertLineNum = InsertLineNum + 1
                     .AFTListInsert(InsertLineNum, "Loss Factor Units", 136)
