@@ -423,8 +423,8 @@ Partial Friend Class CJctValve
             ' is not zero.
             If AbsoluteTime = 0 Then
                 TimeToCheck = (TransientControl.StartTimeSeconds * GetConversionFactor(24, "seconds", ParameterData.PreferredUnits(24)))
-                If TimeToCheck <> Me.TransientData(0).XValue(0) And TimeToCheck <> 0.0# Then
-                    ErrorMessage = ErrorMessage & vbCrLf & "Note: The junction transient start time (" & (Me.TransientData(0).XValue(0)).ToString & " " & ParameterData.PreferredUnits(24) & ") is different than simulation start time (" & TimeToCheck.ToString & " " & ParameterData.PreferredUnits(24) & ")."
+                If TimeToCheck <> Me.TransientData(0).XValue(1) And TimeToCheck <> 0.0# Then
+                    ErrorMessage = ErrorMessage & vbCrLf & "Note: The junction transient start time (" & (Me.TransientData(0).XValue(1)).ToString & " " & ParameterData.PreferredUnits(24) & ") is different than simulation start time (" & TimeToCheck.ToString & " " & ParameterData.PreferredUnits(24) & ")."
                 End If
             End If
         Else
