@@ -195,7 +195,7 @@ Partial Friend Class CJctValve
                                 ' of computing them.
                                 If EquivLengthLossType = 3 Then
                                     mvarUserLossValue = SourceValve.mvarUserLossValue
-                                    mvarUserLossValue2 = SourceValve.mvarUserLossValue
+                                    mvarUserLossValue2 = SourceValve.mvarUserLossValue2
                                 ElseIf fieldname > 0 Then
                                     ' Roughness type 3 passes the pipe's own roughness; any other
                                     ' type passes 120.
