@@ -287,6 +287,13 @@ Friend Class CLanguage 'holds language data - is created as a global class
             ' Only an empty error string from NewFileOpen counts as success.
             If Len(ErrString) = 0 Then
                 ErrLocation = ""
+            Else
+                Response = "The following error occurred reading the file '" & FileName & "'" & vbNewLine
+                Response = Response & ErrString & vbNewLine
+                Response = Response & "English will be used."
+                MsgBox(Response, MsgBoxStyle.Exclamation, AFTAppName)
+                mvarOutputLanguage = 0
+                NewFileClose(FileNum, Nothing, Nothing, Nothing, Nothing)
             End If
 
         Else
@@ -509,8 +516,12 @@ Friend Class CLanguage 'holds language data - is created as a global class
             Call OpenLangFile(ErrString)
             ' OpenLangFile clears ErrLocation only after a successful open. Any text left in it
             ' means the file is missing or failed to open, and nothing below may read from
-            ' FileNum.
-            If Len(ErrString) > 0 Then Exit Sub
+            ' FileNum. OpenLangFile has then set the language back to English, whose output texts are
+            ' restored, as after a missing output heading below.
+            If Len(ErrString) > 0 Then
+                If mvarOutputLanguage = 0 Then Call SetLanguageStrings()
+                Exit Sub
+            End If
 
             ' Each string section is read independently. A missing heading shows one message and
             ' leaves that group with a count of 0, so its lookups return English, while the
@@ -782,11 +793,9 @@ Friend Class CLanguage 'holds language data - is created as a global class
                                         OutputParamObj.OutputCtrlName = OutputParamObj.OutputCtrlNameENGLISH
                                         Call OutputParamObj.SetHeaderText(OutputParamObj.HeaderTextENGLISH)
                                         OutputParamObj.VRText = OutputParamObj.VRTextENGLISH
-                                        ' TankNameEng comes from the same Junction Type lookup as
-                                        ' TankName. While a language file is loaded it is the
-                                        ' translated word if that section has one, so this English
-                                        ' description can carry a translated tank name.
-                                        TankNameEng = LanguageObj.GetLangString(LangGroupEnum.langgroupJCT_TYPE, "Tank")
+                                        ' TankNameEng is the English tank word, so this English
+                                        ' description stays wholly English.
+                                        TankNameEng = "Tank"
                                         OutputParamObj.Description = Trim(ReplaceStringWithString(OutputParamObj.DescriptionTextENGLISH, "jjjj", TankNameEng, False))
                                     End If
                                     OutputParamObj = Nothing
@@ -1032,6 +1041,7 @@ Friend Class CLanguage 'holds language data - is created as a global class
             ' sections that did load. The file number is released here because no later step
             ' closes it.
             NewFileClose(FileNum, Nothing, Nothing, Nothing, Nothing)
+            Call SetLanguageStrings()
 
         End If
 
@@ -1111,8 +1121,8 @@ Friend Class CLanguage 'holds language data - is created as a global class
                 ' own file afterwards.
                 FORMMenus.tb_Options_language_UserSpecified.Text = GetUserLanguage()
                 FORMMenus.tb_Options_language_UserSpecified.Checked = False
-            Else
-                ' A named user file that cannot be found switches the language to English.
+            ElseIf mvarOutputLanguage = 99 Then
+                ' A named user file that cannot be found switches the user language to English.
                 mvarOutputLanguage = 0
             End If
         ElseIf mvarOutputLanguage = 99 Then
