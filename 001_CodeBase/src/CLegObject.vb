@@ -74,7 +74,7 @@ Friend Class CLegObject
         If mvarNumPipes = 0 Then
             InsertAtLocation = 0
         ElseIf UpstreamPipeIndex = 0 Then
-            InsertAtLocation = mvarNumJcts
+            InsertAtLocation = If(StartingJctMissing And mvarNumJcts > 0, mvarNumJcts + 1, mvarNumJcts)
         Else
             Dim i As Integer
             ' Searches from the last pipe back. The stored sign is dropped but UpstreamPipeIndex
@@ -89,7 +89,7 @@ Friend Class CLegObject
 
         ' An unmatched upstream pipe places the junction after the last one.
         If InsertAtLocation < 0 Then
-            InsertAtLocation = mvarNumJcts
+            InsertAtLocation = If(StartingJctMissing And mvarNumJcts > 0, mvarNumJcts + 1, mvarNumJcts)
         End If
 
         mvarNumJcts = mvarNumJcts + 1
