@@ -237,7 +237,7 @@ Friend Class CMatInsThermalProps
             Next j
         Case MatLibArrow6.InsulationCurveTypes.RawDataEntry
             With RawDataCond(Index)
-                PointVal = .GetInterpolatedValueSolverUnits(TVal, 1, True, 0, False, False, False)
+                PointVal = .GetInterpolatedValueSolverUnits(Temperature, 1, True, 0, False, False, False)
             End With
         End Select
         ' A zero or negative value from a fit or an interpolation is clamped to 0.
