@@ -27,7 +27,7 @@ Partial Module COMPDATA
                 JctObj(TempDimIndex).GoJunction.Document.Remove(JctObj(TempDimIndex).GoJunction.RENVEVIALabel)
                 JctObj(TempDimIndex).GoJunction.Document.Remove(JctObj(TempDimIndex).GoJunction)
 NextDimIndex:
-                JctObj(TempDimIndex).GoJunction.Image.Image.Dispose()
+                If JctObj(TempDimIndex).GoJunction IsNot Nothing Then JctObj(TempDimIndex).GoJunction.Image.Image.Dispose()
 
             Next TempDimIndex
         Catch ex As System.Exception
@@ -276,12 +276,13 @@ NextDimIndex:
 
         End If
 
-        ' In EXE_Mode a runtime error jumps to Err_Renamed and is dropped with nothing
-        ' reported, possibly after only part of the write. Outside EXE_Mode errors reach the
+        ' In EXE_Mode a runtime error jumps to Err_Renamed and is passed to ProcessError,
+        ' possibly after only part of the write. Outside EXE_Mode errors reach the
         ' caller.
         Exit Sub
 
 Err_Renamed:
+        Call ProcessError("MainMod", "SetRawData", Err.Number, Err.Description)
 
     End Sub
 
@@ -388,6 +389,7 @@ Err_Renamed:
                     If TempResult <> Windows.Forms.DialogResult.OK Or .OptChosen = 2 Then
                         'User canceled the change - bop out
                         OverwriteOption = cancel_overwrite
+                        .Dispose()
                         Exit Sub
                     ElseIf .OptChosen = 0 Then
                         'Create an entirely new raw data set for this one object only
@@ -398,6 +400,7 @@ Err_Renamed:
                         OverwriteOption = overwriteModeCurrent
                     End If
                 End With
+                CheckOverWriteOptionDialog.Dispose()
                 CheckOverWriteOptionDialog = Nothing
             End If
         Else
@@ -656,7 +659,7 @@ Err_Renamed:
             'remove any Darby3K losses from the Pipe Add Loss object
             With PipeObj(PipeIndex)
 
-                For AddLossIndex = 1 To .AddLossObj.NumAddLosses
+                For AddLossIndex = .AddLossObj.NumAddLosses To 1 Step -1
                     'steps through the pipe additional loss object
                     LossIndex = .AddLossObj.LossIndex(AddLossIndex)
                     ' A LossIndex of 0 or less has no AddLossMgr entry to look up and is left

@@ -379,7 +379,7 @@ ErrHandler:
         NumPipes = MaxPipeIndex
         For npipe = 1 To NumPipes
             With PipeObj(npipe)
-                For nloss = 1 To .AddLossObj.NumAddLosses
+                For nloss = .AddLossObj.NumAddLosses To 1 Step -1
                     non_darby_nloss = .AddLossObj.LossIndex(nloss)
                     ' Loss indices of zero or below are skipped, so only valid entries are looked
                     ' up in AddLossMgr.
