@@ -423,10 +423,11 @@ Partial Module COMPDATA
 		''' holds only the empty table that InitializeDataTable leaves.
 		''' </summary>
 		Sub CopyMeFrom(ByRef OtherPFAParamStruct As PFAParamsStruct)
-			' InitializeDataTable runs first, so this instance always has a table with the eight
-			' columns, even before the table is replaced below.
-			InitializeDataTable()
+			' InitializeDataTable runs first unless this instance already holds the source's own
+			' table, whose rows must be kept for the copy made below.
+			If DataTableForPFA IsNot OtherPFAParamStruct.DataTableForPFA Then InitializeDataTable()
 			PFAPulseLocationTag = OtherPFAParamStruct.PFAPulseLocationTag
+			PFAPulseLocationJctIndex = OtherPFAParamStruct.PFAPulseLocationJctIndex
 			PFAPulseStartTime = OtherPFAParamStruct.PFAPulseStartTime
 			PFAPulseStartTimeUnits = OtherPFAParamStruct.PFAPulseStartTimeUnits
 			PFAPulseMagnitudeType = OtherPFAParamStruct.PFAPulseMagnitudeType
