@@ -183,7 +183,7 @@ Friend Class CPathObj
                         'check to see if default "problem" directory can even be accessed.
                         StoreDir = CurDir()
                         Attr = 0 'just in case, cuz we are about to check it.
-                        System.Environment.CurrentDirectory = POCheckPath
+                        If System.IO.Directory.Exists(POCheckPath) Then Attr = 1
                         If Attr = 0 Then
                             'This message probably should not appear as the related file does
                             'not have to exist.
