@@ -922,8 +922,13 @@ ErrHandler:
                 'No user input for annulus internal insulation are available
 
             Case PipeGeometry.gemRectDuct
-                TempWidth = ReducedDuctDimensionForInternalInsulation(mvarSolverDuctWidthFeet, False)
-                TempHeight = ReducedDuctDimensionForInternalInsulation(mvarSolverDuctHeightFeet, False)
+                If diaChangeType = diaChangeEnum.diaInput Or diaChangeType = diaChangeEnum.diaInputReduced Then
+                    TempWidth = ReducedDuctDimensionForInternalInsulation(mvarDuctWidthFeet, False)
+                    TempHeight = ReducedDuctDimensionForInternalInsulation(mvarDuctHeightFeet, False)
+                Else
+                    TempWidth = ReducedDuctDimensionForInternalInsulation(mvarSolverDuctWidthFeet, False)
+                    TempHeight = ReducedDuctDimensionForInternalInsulation(mvarSolverDuctHeightFeet, False)
+                End If
                 TempArea = TempWidth * TempHeight
                 If TempArea <= 0 Then
                     TempArea = 0.00001
