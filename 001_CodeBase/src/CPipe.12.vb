@@ -134,7 +134,7 @@ Partial Class CPipe
         End If
         'Ensure the value is converted to correct impedance units
         Multiplier = UNITS.ConvertPressure(1.0#, "", COMPDATA.ParameterData.PreferredUnits(GlobalMod.ColumnEnum.Pipe_Pressure_Total), -1.0#)
-        Divisor = UNITS.Convert_from_lbm_s(COMPDATA.ParameterData.PreferredUnits(GlobalMod.ColumnEnum.Pipe_Velocity))
+        Divisor = 1.0# / UNITS.Convert_to_FPS(COMPDATA.ParameterData.PreferredUnits(GlobalMod.ColumnEnum.Pipe_Velocity))
         val = B * Multiplier / Divisor
         ImpedanceUserValue = val
 
@@ -351,7 +351,7 @@ Partial Class CPipe
             tempstring = tempstring & "," & "None"
         Next i
         'Version 2.34 3/97 "Notes" added
-        tempstring = tempstring & "," & CDecimalWrite(ToSTR(Len(Notes)))
+        tempstring = tempstring & "," & CDecimalWrite(ToSTR(Len(Trim(Notes))))
         tempstring = tempstring & "," & Trim(Notes)
 
         'Version 2.47 6/97 - added
