@@ -119,12 +119,18 @@ Partial Friend Class CPipe
                 mGoPipe.RealLink.ClearPoints()
                 VertexType = .VertexType
                 ' ReDim without Preserve discards the old coordinates. Index 0 is allocated but
-                ' the loop starts at 1. Only the diagram link gets points here.
+                ' the loop starts at 1. The diagram link gets points and the actual coordinates are copied.
                 ReDim mvarXactual(.NumVerticies)
                 ReDim mvarYactual(.NumVerticies)
                 ReDim mvarZactual(.NumVerticies)
                 For LSN = 1 To .NumVerticies
                     mGoPipe.RealLink.AddPoint(New System.Drawing.PointF(.Xwksp(LSN), .Ywksp(LSN)))
+                    ' A point drawn after the source's coordinates were sized has none.
+                    If LSN <= UBound(.mvarXactual) Then
+                        mvarXactual(LSN) = .mvarXactual(LSN)
+                        mvarYactual(LSN) = .mvarYactual(LSN)
+                        mvarZactual(LSN) = .mvarZactual(LSN)
+                    End If
                 Next LSN
             End If 'CopyLevel < 5
             ActualXYZUnits = .ActualXYZUnits
@@ -464,6 +470,7 @@ Partial Friend Class CPipe
                 End If
             ElseIf UnitsExist(ThisJct.ElevationUnits) = False Then
                 'Downstream jct has no elevation units, no way to convert since no elevation data exists ... don't set end elevation
+                tempElev = mvarLengthSegmentEndElev(mvarNumLengthSegments)
             Else
                 'Both jct and this pipe have units and a value for the elevation
 
@@ -477,9 +484,9 @@ Partial Friend Class CPipe
                     tempElev = tempElev * Convert_To_Feet(ThisJct.ElevationUnits) * Convert_From_Feet(mvarElevationUnits)
                 End If
             End If
-            ' This line runs whatever branch was taken above. Where no branch assigned tempElev,
-            ' it keeps its default of 0, and 0 becomes the end elevation of the last length
-            ' segment.
+            ' This line runs whatever branch was taken above. Where the first branch finds no
+            ' junction units, tempElev keeps its default of 0, and 0 becomes the end elevation of
+            ' the last length segment.
             mvarLengthSegmentEndElev(mvarNumLengthSegments) = tempElev
 
             ThisJct = Nothing
