@@ -32,6 +32,9 @@ Partial Friend Class CPipe
 
         Next i
 
+        ' The points were shifted down over the removed one, so the last point is the spare.
+        DirectCast(mGoPipe.RealLink, GoStroke).RemovePoint(DirectCast(mGoPipe.RealLink, GoStroke).PointsCount - 1)
+
         'Redim the arrays
         ReDim Preserve mvarXactual(DirectCast(mGoPipe.RealLink, GoStroke).PointsCount)
         ReDim Preserve mvarYactual(DirectCast(mGoPipe.RealLink, GoStroke).PointsCount)
