@@ -120,7 +120,8 @@ Partial Friend Class CPipe
                         End If
                     ElseIf RoughnessType = FrictionModelEnum.DualCurveFrictionFactor Then
                         If UnitsExist(UnitsString) = True Then
-                            Roughness = .FrictionValue(DatabaseIndex) * GetConversionFactor(UnitsOfMeasureEnum.Force, .FrictionValueUnits(DatabaseIndex), UnitsString)
+                            ' Model 1 is relative roughness (e/D), a ratio: no unit conversion.
+                            Roughness = .FrictionValue(DatabaseIndex)
                         Else
                             Roughness = .FrictionValue(DatabaseIndex)
                             RoughnessUnits = .FrictionValueUnits(DatabaseIndex)
