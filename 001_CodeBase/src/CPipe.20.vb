@@ -305,7 +305,7 @@ Partial Friend Class CPipe
                                 mvarStoredRoughness = mvareps
                                 mvareps = epsSolver
                                 mvarRoughnessDB = UndefinedStr
-                                mvarRoughness = epsSolver * Convert_To_s2_ft5(mvarSolverRoughnessUnits)
+                                mvarRoughness = epsSolver * Convert_From_s2_ft5(mvarSolverRoughnessUnits)
 
                         End Select
                     Else
