@@ -407,7 +407,7 @@ ErrHandler:
             If EXE_Mode = True Then On Error GoTo ErrHandler
 
 
-            If Index < 0 Or Index > mGoPipe.RealLink.PointsCount Then
+            If Index <= 0 Or Index > mGoPipe.RealLink.PointsCount Then
                 Xwksp = 0
             Else
 
