@@ -1385,6 +1385,7 @@ Partial Friend Class CPipe
             ChkPipeMSTConsistency((SourcePipe.PipeIndex), (SourcePipe.Geometry), MSTErrorNo, ErrorString)
             If MSTErrorNo <> 0 Then
                 mvarErrorString = ErrorString & "'. Material and diameter changes not made."
+                AddStringToErrorArray(mvarErrorString)
                 hasError = True
                 CopyMeFromMST(BackupPipe, False)
             End If
