@@ -501,13 +501,13 @@ Partial Friend Class CPipe
                             Else
                                 ' Builds a single default block with loss ID 800 in the form
                                 ' "800:1:<value>:-1".
-                                PipeLossString = ToSTR(800) & ":1:" & CDecimalWrite(ToSTR(NewSingleParam)) & ":-1"
+                                PipeLossString = ToSTR(800) & ":1:" & CDecimalWrite(ToSTR(LossSingleParam)) & ":-1"
                             End If
 
                             ' The loss object is reparsed from the new string so it and
                             ' PipeLossString stay in step.
                             AddLossObj.ParseLossString(PipeLossString, False)
-                            Losses = NewSingleParam
+                            Losses = LossSingleParam
                         Else
                             ChangeErrorFlag = ChangeObjErrorEnum.chngerrParamValueInvalid
                         End If
