@@ -937,8 +937,18 @@ Friend Class CPipeSize
         ' When EXE_Mode is true, errors such as reading erased arrays are skipped and the line is
         ' built from whatever succeeded.
         If EXE_Mode Then On Error Resume Next
-        LocalNumFrictionDataSets = NumFrictionDataSets(BuildDBIndex, OriginMST)
-        LocalNumInsulationDataSets = NumInsulationDataSets(BuildDBIndex, OriginMST)
+        LocalNumFrictionDataSets = 0
+        For i = 1 To mvarNumFrictionDataSets
+            If (mvarFrictionSourceDBIndex(i) = BuildDBIndex Or BuildDBIndex = -1) And (mvarFrictionDataStructureOrigin(i) = OriginMST Or OriginMST = -1) Then
+                LocalNumFrictionDataSets = LocalNumFrictionDataSets + 1
+            End If
+        Next i
+        LocalNumInsulationDataSets = 0
+        For i = 1 To mvarNumInsulationDateSets
+            If (mvarInsulationSourceDBIndex(i) = BuildDBIndex Or BuildDBIndex = -1) And (mvarInsulationDataStructureOrigin(i) = OriginMST Or OriginMST = -1) Then
+                LocalNumInsulationDataSets = LocalNumInsulationDataSets + 1
+            End If
+        Next i
         ' Returns an empty string when nothing matches the filter and neither default was set by
         ' the user. AddNewType treats an empty string as nothing to load.
         If LocalNumFrictionDataSets = 0 And LocalNumInsulationDataSets = 0 And FrictionDataSetDefaultSetByUser = False And InsulationDataSetDefaultSetByUser = False Then
