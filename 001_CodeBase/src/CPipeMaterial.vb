@@ -317,12 +317,12 @@ Friend Class CPipeMaterial
     Public ReadOnly Property NumFrictionDataSets(Optional ByVal BuildDBIndex As Integer = -1, Optional ByVal Origin As Integer = -1) As Integer
         Get
             Dim ndex As Integer, RequestedNumFrictionDataSets As Integer
-            If (BuildDBIndex < 0) Then
+            If (BuildDBIndex < 0) And Origin = -1 Then
                 NumFrictionDataSets = mvarNumFrictionDataSets
             Else
                 RequestedNumFrictionDataSets = 0  'default.
                 For ndex = 1 To mvarNumFrictionDataSets
-                    If mvarFrictionSourceDBIndex(ndex) = BuildDBIndex And (Origin = mvarFrictionDataStructureOrigin(ndex) Or Origin = -1) Then
+                    If (mvarFrictionSourceDBIndex(ndex) = BuildDBIndex Or BuildDBIndex = -1) And (Origin = mvarFrictionDataStructureOrigin(ndex) Or Origin = -1) Then
                         RequestedNumFrictionDataSets = RequestedNumFrictionDataSets + 1
                     End If
                 Next ndex
@@ -333,12 +333,12 @@ Friend Class CPipeMaterial
     Public ReadOnly Property NumInsulationDataSets(Optional ByVal BuildDBIndex As Integer = -1, Optional ByVal Origin As Integer = -1) As Integer
         Get
             Dim ndex As Integer, RequestedNumInsulationDataSets As Integer
-            If (BuildDBIndex < 0) Then
+            If (BuildDBIndex < 0) And Origin = -1 Then
                 NumInsulationDataSets = mvarNumInsulationDateSets
             Else
                 RequestedNumInsulationDataSets = 0  'default.
                 For ndex = 1 To mvarNumInsulationDateSets
-                    If mvarInsulationSourceDBIndex(ndex) = BuildDBIndex And (Origin = mvarInsulationDataStructureOrigin(ndex) Or Origin = -1) Then
+                    If (mvarInsulationSourceDBIndex(ndex) = BuildDBIndex Or BuildDBIndex = -1) And (Origin = mvarInsulationDataStructureOrigin(ndex) Or Origin = -1) Then
                         RequestedNumInsulationDataSets = RequestedNumInsulationDataSets + 1
                     End If
                 Next ndex

@@ -331,12 +331,12 @@ Friend Class CPipeType
         Get
             Dim Index As Integer, NumWritten As Integer
             'Optionally provide the build DB index to only write out the data sets defined in the DB being built
-            If BuildDBIndex < 0 Then
+            If BuildDBIndex < 0 And Origin = -1 Then
                 NumInsulationDataSets = mvarNumInsulationDateSets
             Else
                 NumWritten = 0
                 For Index = 1 To mvarNumInsulationDateSets
-                    If mvarInsulationSourceDBIndex(Index) = BuildDBIndex And (Origin = mvarInsulationDataStructureOrigin(Index) Or Origin = -1) Then NumWritten += 1
+                    If (mvarInsulationSourceDBIndex(Index) = BuildDBIndex Or BuildDBIndex = -1) And (Origin = mvarInsulationDataStructureOrigin(Index) Or Origin = -1) Then NumWritten += 1
                 Next Index
                 NumInsulationDataSets = NumWritten
             End If
@@ -382,12 +382,12 @@ Friend Class CPipeType
         Get
             Dim Index As Integer, NumWritten As Integer
             'Optionally provide the build DB index to only write out the data sets defined in the DB being built
-            If CheckDBIndex < 0 Then
+            If CheckDBIndex < 0 And Origin = -1 Then
                 NumFrictionDataSets = mvarNumFrictionDataSets
             Else
                 NumWritten = 0
                 For Index = 1 To mvarNumFrictionDataSets
-                    If mvarFrictionSourceDBIndex(Index) = CheckDBIndex And (Origin = mvarFrictionDataStructureOrigin(Index) Or Origin = -1) Then NumWritten += 1
+                    If (mvarFrictionSourceDBIndex(Index) = CheckDBIndex Or CheckDBIndex = -1) And (Origin = mvarFrictionDataStructureOrigin(Index) Or Origin = -1) Then NumWritten += 1
                 Next Index
                 NumFrictionDataSets = NumWritten
             End If
