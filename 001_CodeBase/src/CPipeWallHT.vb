@@ -145,6 +145,7 @@ Friend Class CPipeWallHT
         For AxialNode = 0 To mvarNumSections
             For RadialNode = 0 To mvarMaxRadialNodes
                 GetDoubleData(ArchiveString, IPos, sepTypeEnum.sepComma, TempValueD, Errored)
+                If Errored <> 0 Then Exit Sub
                 mvarTempProfile(RadialNode, AxialNode) = TempValueD
             Next RadialNode
         Next AxialNode
