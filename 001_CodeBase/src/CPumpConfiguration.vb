@@ -184,15 +184,14 @@ Friend Class CPumpConfiguration
         OutString = OutString & "," & CDecimalWrite(CommonStrings.ToSTR(RunoutFlowType))
         OutString = OutString & "," & CDecimalWrite(CommonStrings.ToSTR(RunoutFlow))
         OutString = OutString & "," & Trim(RunoutFlowUnits)
+        ' This runs before BEPUser is written, so the string and the object both hold 0.
+        If UnitsExist(BEPUserUnits) = False Then BEPUser = 0#
         ' A BuildToVersionNum of 0 or less leaves out the BEP fields, matching version 0 strings
         ' that ParseData reads without them.
         If BuildToVersionNum > 0 Then
             OutString = OutString & "," & CDecimalWrite(CommonStrings.ToSTR(BEPUser))
             OutString = OutString & "," & Trim(BEPUserUnits)
         End If
-        ' This runs after BEPUser has been written, so the string keeps the old value while the
-        ' object is reset to 0.
-        If UnitsExist(BEPUserUnits) = False Then BEPUser = 0#
         BuildData = OutString
     End Function
     ''' <summary>
@@ -421,9 +420,9 @@ Friend Class CPumpConfiguration
                 'This field, the NumCurve Consts, needs to have special handline incase
                 'the number of constants is different than the parent.
                 SetCounterFieldInfo(ActionType, 1, NumCounterFields, IPos, ScenarioString, StartPos, ParentPos, ParentString, SepType, ScenarioVal, ParentVal, ScenarioError, FieldSource, 0)
-                ' When the scenario holds a positive NPSH constant count, both sides are written
+                ' When the scenario holds an NPSH constant count of zero, both sides are written
                 ' as "0". FoundZeroFlag carries this into the field 12 call below.
-                If CInteger(ScenarioVal, False) > 0 Then
+                If CInteger(ScenarioVal, False) = 0 Then
                     FoundZeroFlag = True
                     ScenarioError = 0
                     ScenarioVal = "0"
