@@ -67,6 +67,7 @@ Friend Class CRawDataSet
             For ThisXPoint = 1 To mvarNumDataPoints
                 mvarYValue(ThisYGroup - 1, ThisXPoint) = mvarYValue(ThisYGroup, ThisXPoint)
             Next
+            mvarYUnits(ThisYGroup - 1) = mvarYUnits(ThisYGroup)
         Next
         mvarNumYGroups = mvarNumYGroups - 1
     End Sub
@@ -1635,7 +1636,7 @@ Friend Class CRawDataSet
                                             CSingle(.get_TextMatrix(ThisRow, ThisCol), False, False), ThisCol - XCol, -4, True)
                                 Else 'leave as is
                                     TempInt = AddXYData(CSingle(.get_TextMatrix(ThisRow, XCol), False, False), _
-                                            CSingle(.get_TextMatrix(ThisRow, ThisCol), False, False), ThisCol - XCol, -1)
+                                            CSingle(.get_TextMatrix(ThisRow, ThisCol), False, False), ThisCol - XCol, 0, True)
                                 End If
                             Else
                                 UnusedInt = AddXYData(CSingle(.get_TextMatrix(ThisRow, XCol), False, False), _
