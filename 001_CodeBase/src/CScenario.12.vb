@@ -103,9 +103,9 @@ Partial Friend Class CScenario
             mvarVRDataLine(ILine) = WriteString
         End If
 
-        ' AutoRefresh is written only when it differs from the parent. A full build does not force
-        ' it, unlike the keywords that follow.
-        If ScenarioVRData.AutoRefresh <> mvarParentVRData.AutoRefresh Then
+        ' AutoRefresh is written when it differs from the parent or when a full record is needed,
+        ' like the keywords that follow.
+        If ScenarioVRData.AutoRefresh <> mvarParentVRData.AutoRefresh Or IsFullVRLineNeeded Then
             ILine = ILine + 1
             ReDim Preserve mvarVRDataName(ILine)
             ReDim Preserve mvarVRDataLine(ILine)
