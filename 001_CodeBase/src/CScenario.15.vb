@@ -628,6 +628,7 @@ Partial Friend Class CScenario
                     End Select
                 End If
             End With
+            frmGenOpt.Dispose()
 
             If DoTheFluidCompare Then
                 FormGlobalMesssage.Visible = True
