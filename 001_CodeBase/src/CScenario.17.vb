@@ -549,8 +549,8 @@ Partial Friend Class CScenario
                     GetScenarioOptDataText = CStr(ScenarioCostSettings.SystemLife) & " " & ScenarioCostSettings.SystemLifeUnits
                 Case Is = 7
                     GetScenarioOptDataText = ToSTR(ScenarioCostSettings.InterestRate) & " " & ScenarioCostSettings.RatePerPeriod
-                    GetScenarioOptDataText = ToSTR(ScenarioCostSettings.InflationRate) & " " & ScenarioCostSettings.RatePerPeriod
-                    GetScenarioOptDataText = ToSTR(ScenarioCostSettings.MaxInitialCost) & " " & ScenarioCostSettings.MaxInitialCostUnits
+                    GetScenarioOptDataText = GetScenarioOptDataText & ", " & ToSTR(ScenarioCostSettings.InflationRate) & " " & ScenarioCostSettings.RatePerPeriod
+                    GetScenarioOptDataText = GetScenarioOptDataText & ", " & ToSTR(ScenarioCostSettings.MaxInitialCost) & " " & ScenarioCostSettings.MaxInitialCostUnits
             End Select
 
         End If
