@@ -362,11 +362,12 @@ Partial Friend Class CScenario
 
         'Delete all change lines for the deleted group
         If DeleteScenarioChangeLines Then
+            Do
             iD = 0
             'Get the index of the group name in the arrays
             For i = 1 To NumScenarioGroupDataLines
                 ' Matches on group name only, regardless of type. With several matches, the last
-                ' one is taken.
+                ' one is taken; the search repeats until no line of the group is left.
                 If mvarScenarioGroupDataGroupName(i) = DeletedGroupName Then
                     iD = i
                 End If
@@ -386,6 +387,7 @@ Partial Friend Class CScenario
                 ReDim Preserve mvarScenarioGroupDataGroupName(NumScenarioGroupDataLines)
                 ReDim Preserve mvarScenarioGroupDataGroupType(NumScenarioGroupDataLines)
             End If
+            Loop While iD > 0
         End If
 
         ' Set even when nothing was found or removed.
@@ -460,13 +462,13 @@ Partial Friend Class CScenario
             For [iS] = 1 To ScenarioMgr.NumScenarios
                 If ScenarioMgr.IsScenarioADescendantOf(ScenarioMgr.Scenario([iS]).FullPath, FullPath) And Not ScenarioMgr.Scenario([iS]).DisconnectedFlag Then
                     ScenarioMgr.Scenario([iS]).DeleteScenarioGroup(GroupName, GroupType, DeleteScenarioChangeLines)
-                    GroupMasterRegistry.Item(iG).RemoveScenario([iS])
+                    If iG > 0 Then GroupMasterRegistry.Item(iG).RemoveScenario([iS])
                 End If
             Next [iS]
         End If
 
         'If the group is not used anywhere, remove it from the registry
-        If GroupMasterRegistry.Item(iG).NumScenarios = 0 And Not GroupMasterRegistry.Item(iG).IsUsedInAllScenarios Then
+        If iG > 0 AndAlso GroupMasterRegistry.Item(iG).NumScenarios = 0 AndAlso Not GroupMasterRegistry.Item(iG).IsUsedInAllScenarios Then
             GroupMasterRegistry.DeleteGroup(GroupName, GroupType)
         End If
 
@@ -507,7 +509,7 @@ Partial Friend Class CScenario
                 mvarScenarioGroupDataLine(iG) = "NEW"
                 mvarScenarioGroupDataLine(iG) = mvarScenarioGroupDataLine(iG) & "," & mvarScenarioGroupDataGroupName(iG)
                 mvarScenarioGroupDataLine(iG) = mvarScenarioGroupDataLine(iG) & "," & CInt(mvarScenarioGroupDataGroupType(iG))
-                mvarScenarioGroupDataLine(iG) = mvarScenarioGroupDataLine(iG) & "," & mvarScenarioGroup(iG).BuildData
+                mvarScenarioGroupDataLine(iG) = mvarScenarioGroupDataLine(iG) & "," & mvarScenarioGroup(iO).BuildData
             Else
                 ' Otherwise the zero-based fields 1 and 3 get the new name. For example
                 ' "X,Old,2,Old,rest" becomes "X,New,2,New,rest".
