@@ -383,7 +383,7 @@ Partial Friend Class CScenario
                                     FileCopy(DBObj.FileName & "-new", DBObj.FileName)
                                 End If
                             Else
-                                DBObj.ResetParentConnectionOnConvert(DefaultName.ToString.Trim & ".dat", DefaultName.ToString.Trim)
+                                DBObj.ResetParentConnectionOnConvert(DBObj.DBParentDesc.Trim & ".dat", DBObj.DBParentDesc.Trim)
                             End If
                             'Update this value in the line
                             mvarDBConnectionLine(Count) = DBObj.BuildDBString
