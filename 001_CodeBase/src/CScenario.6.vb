@@ -194,7 +194,7 @@ Partial Friend Class CScenario
                 ReDim mvarTransientMessageArchiveJctTag(mvarNumArchiveSets, 1)
             End If
 
-            For ArchiveSet = 1 To mvarNumArchiveSets
+            For ArchiveSet = mvarNumArchiveSets To mvarNumArchiveSets
 
                 For LCntr = 1 To mvarTransientMessageArchiveNumber(mvarNumArchiveSets)
                     NextData = NewLineInput(FileNum)
@@ -683,7 +683,7 @@ ErrHandler:
                     End If
                     ' The converted pair is written back in the same "x,y" form, so later readers
                     ' parse it like a current-version line.
-                    mvarVRDataLine(LCntr) = LocX.ToString() & "," & LocY.ToString()
+                    mvarVRDataLine(LCntr) = LocX.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & LocY.ToString(System.Globalization.CultureInfo.InvariantCulture)
                 End If
 
                 If ToUpperAFT(mvarVRDataName(LCntr)) = "VRLEGENDLOCATION" Then
@@ -695,7 +695,7 @@ ErrHandler:
                         LocX = ConvertTwipsToPixelsX(LocX)
                         LocY = ConvertTwipsToPixelsY(LocY)
                     End If
-                    mvarVRDataLine(LCntr) = LocX.ToString() & "," & LocY.ToString()
+                    mvarVRDataLine(LCntr) = LocX.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & LocY.ToString(System.Globalization.CultureInfo.InvariantCulture)
                 End If
             Next LCntr
         End If
