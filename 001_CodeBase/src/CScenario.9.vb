@@ -1069,7 +1069,7 @@ Partial Friend Class CScenario
             For Index = 1 To Me.NumScenarioJctDeltas - 1
                 strData = strData & ScenarioJctDeltas(Index).DeltaType & ","
             Next
-            strData = strData & ScenarioJctDeltas(Index).DeltaType
+            If Me.NumScenarioJctDeltas > 0 Then strData = strData & ScenarioJctDeltas(Index).DeltaType
             mvarOutputDataLine(Count) = strData
 
             'Add entires to the output data line array
@@ -1079,7 +1079,7 @@ Partial Friend Class CScenario
             For Index = 1 To Me.NumScenarioJctDeltas - 1
                 strData = strData & ScenarioJctDeltas(Index).JctDeltaUnits & ","
             Next
-            strData = strData & ScenarioJctDeltas(Index).JctDeltaUnits
+            If Me.NumScenarioJctDeltas > 0 Then strData = strData & ScenarioJctDeltas(Index).JctDeltaUnits
             mvarOutputDataLine(Count) = strData
 
             'Add entires to the output data line array
@@ -1087,7 +1087,7 @@ Partial Friend Class CScenario
             For Index = 1 To Me.NumScenarioJctDeltas - 1
                 strData = strData & ScenarioJctDeltas(Index).UpJct & ","
             Next
-            strData = strData & ScenarioJctDeltas(Index).UpJct
+            If Me.NumScenarioJctDeltas > 0 Then strData = strData & ScenarioJctDeltas(Index).UpJct
             mvarOutputDataLine(Count) = strData
 
             'Add entires to the output data line array
@@ -1095,7 +1095,7 @@ Partial Friend Class CScenario
             For Index = 1 To Me.NumScenarioJctDeltas - 1
                 strData = strData & ScenarioJctDeltas(Index).DownJct & ","
             Next
-            strData = strData & ScenarioJctDeltas(Index).DownJct
+            If Me.NumScenarioJctDeltas > 0 Then strData = strData & ScenarioJctDeltas(Index).DownJct
             mvarOutputDataLine(Count) = strData
         End If
 
