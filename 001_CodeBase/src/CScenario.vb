@@ -185,7 +185,6 @@ Partial Friend Class CScenario
     ''' </summary>
     Public ReadOnly Property ScenarioEqnOfState() As String
         Get
-            On Error Resume Next
             Dim T As String = ""
 
 
@@ -356,8 +355,8 @@ Partial Friend Class CScenario
                 ReDim Preserve mvarSpecialValveChange(mvarNumArchiveSets)
                 ReDim Preserve mvarGenOptDataArchive(mvarNumArchiveSets)
                 ReDim Preserve mvarLegArchiveData(CodeBase.SolveMod.GetNumLegsInSolver(), mvarNumArchiveSets)
-                ReDim Preserve mvarTransientMessageArchive(mvarNumArchiveSets, NumDataPoints)
-                ReDim Preserve mvarTransientMessageArchiveJctTag(1, NumDataPoints)
+                mvarTransientMessageArchive = ResizeArchive(mvarTransientMessageArchive, mvarNumArchiveSets, NumDataPoints)
+                mvarTransientMessageArchiveJctTag = ResizeArchive(mvarTransientMessageArchiveJctTag, mvarNumArchiveSets, NumDataPoints)
                 ReDim Preserve mvarTransientMessageArchiveNumber(mvarNumArchiveSets)
                 ReDim Preserve mvarTransientJctExtrapolation(mvarNumArchiveSets)
                 If CodeBase.GlobalMod.IsAutomatedSizingUsedAny Then
@@ -379,7 +378,7 @@ Partial Friend Class CScenario
                 ReDim Preserve mvarGenOptDataArchive(mvarNumArchiveSets)
                 ReDim Preserve mvarLegArchiveData(CodeBase.SolveMod.GetNumLegsInSolver(), mvarNumArchiveSets)
                 ReDim Preserve mvarTransientMessageArchive(mvarNumArchiveSets, NumDataPoints)
-                ReDim Preserve mvarTransientMessageArchiveJctTag(1, NumDataPoints)
+                ReDim Preserve mvarTransientMessageArchiveJctTag(mvarNumArchiveSets, NumDataPoints)
                 ReDim Preserve mvarTransientMessageArchiveNumber(mvarNumArchiveSets)
                 ReDim Preserve mvarTransientJctExtrapolation(mvarNumArchiveSets)
                 If CodeBase.GlobalMod.IsAutomatedSizingUsedAny Then
@@ -506,6 +505,19 @@ Partial Friend Class CScenario
         objStr = Nothing
 
     End Sub
+    Private Shared Function ResizeArchive(Of T)(ByVal Source(,) As T, ByVal Rows As Integer, ByVal Cols As Integer) As T(,)
+        Dim Result(Rows, Cols) As T
+        Dim r As Integer
+        Dim c As Integer
+        If Source IsNot Nothing Then
+            For r = 0 To Math.Min(Rows, Source.GetUpperBound(0))
+                For c = 0 To Math.Min(Cols, Source.GetUpperBound(1))
+                    Result(r, c) = Source(r, c)
+                Next c
+            Next r
+        End If
+        Return Result
+    End Function
     ''' <summary>
     ''' Merges database entries into DBConnect, which is indexed from 1. Entries are matched by
     ''' Description. A later entry replaces an earlier one with the same Description, and an
