@@ -446,6 +446,12 @@ Partial Friend Class CScenarioManager
                     Exit For
                 End If
             Next j
+            For j = 1 To ScenNumTags
+                If TagArray(j) = ParentTagArray(i) Then
+                    LocDeleted = True
+                    Exit For
+                End If
+            Next j
             If Not LocDeleted Then
                 ScenNumTags = ScenNumTags + 1
                 ReDim Preserve TagArray(ScenNumTags)
