@@ -156,6 +156,7 @@ Partial Friend Class CScenarioManager
                     If Not FileExists(ScenarioMgr.Scenario(Scenario).KBaseOutputFileNameFullPath) Then
                         'check name conventions
                         DataPos = Len(ScenarioMgr.Scenario(Scenario).KBaseOutputFileName) - 5
+                        If DataPos < 2 Then DataPos = 2
                         Do Until DataPos = 2 Or Mid(ScenarioMgr.Scenario(Scenario).KBaseOutputFileName, DataPos, 1) = "_"
                             DataPos = DataPos - 1
                         Loop
