@@ -133,10 +133,9 @@ Partial Friend Class CScenarioManager
         Dim MustConvertFiles As Boolean
         Dim MustArchiveFiles As Boolean
 
-        ' In EXE_Mode, runtime errors are skipped over and reading continues at the next
-        ' statement.
+        ' In EXE_Mode, runtime errors stop reading and go to the error handler.
         If EXE_Mode Then
-            On Error Resume Next
+            On Error GoTo ReadAllScenarios_ErrHandler
         End If
         ReadAllScenarios = DRIVERS.ERROR_NONE
 
@@ -435,13 +434,16 @@ GoToDoneCheckingCompatibility:
                     ErrString = "GSC Variable Archive Output"
                     Dummy = "[GSC VARIABLE ARCHIVE DATA -- SCENARIO #" & ToSTR(I) & " -- " & mvarScenario(I).Name & "]"
                     NEWFindHeading(FileNum, Dummy, NumHeadings, False, False)
-                    ' For both GSC archive sections, a missing heading is passed over and the
-                    ' read's return value is not checked, so archives are never cleared here.
+                    ' For both GSC archive sections, a missing heading is passed over; only a
+                    ' failed read clears the archives.
                     If NumHeadings Then
                     Else
                         'call to GSC variable data read
                         FORMMDI.displayStatus("Reading Scenario #" & ToSTR(I) & " of " & ToSTR(mvarNumScenarios) & " -- Archived GSC Variable Data")
                         NumHeadings = mvarScenario(I).ReadScenarioArchiveGSCVariableData(FileNum)
+                        If NumHeadings Then
+                            mvarScenario(I).ClearAllArchives()
+                        End If
                     End If
                 End If
             End If
@@ -456,6 +458,9 @@ GoToDoneCheckingCompatibility:
                         'call to GSC goal data read
                         FORMMDI.displayStatus("Reading Scenario #" & ToSTR(I) & " of " & ToSTR(mvarNumScenarios) & " -- Archived GSC Goal Data")
                         NumHeadings = mvarScenario(I).ReadScenarioArchiveGSCGoalData(FileNum)
+                        If NumHeadings Then
+                            mvarScenario(I).ClearAllArchives()
+                        End If
                     End If
                 End If
             End If
@@ -564,9 +569,9 @@ GoToDoneCheckingCompatibility:
 
         Exit Function
 
-' When ErrString is empty on arrival, the function still returns ERROR_NONE.
+' When ErrString is empty on arrival and no runtime error occurred, the function still returns ERROR_NONE.
 ReadAllScenarios_ErrHandler:
-        If Len(ErrString) Then
+        If Len(ErrString) Or Err.Number <> 0 Then
             ReadAllScenarios = ERROR_MISSING_HEADING
         End If
 
