@@ -427,7 +427,7 @@ Partial Friend Class CScenarioManager
 							iField = 1
 							ct = ""
 						End If
-					ElseIf APipeAppNum = 6 And ActJctType = 26 And APipeSize = 2 Then
+					ElseIf APipeAppNum = 6 And ActJctType = 26 And APipeSize2 = 2 Then
 						GetStringData(ParentString, PStartp, iSep, ct, iField, True)
 					ElseIf Not (ActJctType = 17) And APipeSize2 >= 3 Or APipeSize2 >= 4 Then
 						GetStringData(ParentString, PStartp, iSep, ct, iField, True)
@@ -571,6 +571,7 @@ Partial Friend Class CScenarioManager
 				Case 15
 					cp = AllJctTypeObj.JHeatExch.BuildJctTypeScenarioData(ActionType, PStart, ScenarioString, pt, PStartp, ParentString, pt2, iSep, JctDataOrigin, ScenarioName, APipeAppNum, APipeSize, APipeAppNum2, APipeSize2)
 				Case 18
+					cp = ""
 				Case 12
 					cp = AllJctTypeObj.JOrifice.BuildJctTypeScenarioData(ActionType, PStart, ScenarioString, pt, PStartp, ParentString, pt2, iSep, JctDataOrigin, ScenarioName, APipeAppNum, APipeSize, APipeAppNum2, APipeSize2)
 				Case 4
