@@ -372,7 +372,7 @@ Partial Friend Class CScenarioManager
 			CompareDataString(ActionType, Pipe1Config, Field, Field2, DataOrigin, DataSource, FieldLen, FieldLen2, 0)
 		End If
 		If ActionType = 4 And DataOrigin = datasourceEnum.datasourceScenario Then
-			AllJctTypeObj.SetDataOrigin(i, ScenarioName)
+			PipeObj(0).SetDataOrigin(i, ScenarioName)
 		End If
 		
 		For i = 53 To 73
