@@ -147,14 +147,14 @@ Partial Friend Class CScenarioManager
 
             ShowMessage(ThisMess, MessageBoxIcon.Exclamation, MessageBoxButtons.OK, -1)
             ' On a user cancel, the previously loaded scenario is reloaded. Any other failure
-            ' falls back to the base scenario at index 1.
+            ' falls back to the base scenario at index 1, unless that scenario was the one that failed.
             If ErrMess = "User cancelled scenario loading." And LastScenarioExists() Then
                 ThisMess = "The previous will now be loaded."
 
                 ShowMessage(ThisMess, MessageBoxIcon.Exclamation, MessageBoxButtons.OK, -1)
                 ' With LoadLast True, the path argument is replaced by mvarLastScenario.
                 LoadNewScenario(ScenarioPathName, True)
-            Else
+            ElseIf ScenarioPathName <> mvarScenario(1).Name Then
                 ThisMess = "There has been an error loading a scenario. The Base Scenario will now be loaded."
 
                 ShowMessage(ThisMess, MessageBoxIcon.Exclamation, MessageBoxButtons.OK, -1)
