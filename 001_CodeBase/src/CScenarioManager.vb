@@ -141,13 +141,13 @@ Partial Friend Class CScenarioManager
         Dim TempScenario As CScenario
         Dim LastScenIndex As Integer
 
+        LastScenIndex = GetScenarioIndex(mvarLastScenario)
         TempScenario = mvarScenario(Scenario1Index)
         mvarScenario(Scenario1Index) = mvarScenario(Scenario2Index)
         mvarScenario(Scenario2Index) = TempScenario
         TempScenario = Nothing
 
         ' Update the data structure
-        LastScenIndex = GetScenarioIndex(mvarLastScenario)
         If LastScenIndex = Scenario1Index Then
             mvarLastScenario = mvarScenario(Scenario2Index).FullPath
         ElseIf LastScenIndex = Scenario2Index Then
