@@ -116,6 +116,10 @@ Friend Class CTagNode
                     DelCheck = True
                     Exit For
                 End If
+            ElseIf mvarTagScenario(Index) = "*!" & ScenarioPathName Then
+                'already marked as deleted
+                DelCheck = True
+                Exit For
             End If
         Next
         '
@@ -321,6 +325,9 @@ Friend Class CTagNode
         For I = 1 To mvarNumScenarios
             If mvarTagScenario(I) = OldName Then
                 mvarTagScenario(I) = NewName
+                Exit For
+            ElseIf mvarTagScenario(I) = "*!" & OldName Then
+                mvarTagScenario(I) = "*!" & NewName
                 Exit For
             End If
         Next
