@@ -441,7 +441,8 @@ Friend Class CTagRegister
                 n = mvarTagNode(n).NextTagIndex
             Loop
 
-            'No gap found among the tags: no tag is available.
+            'No gap found among the tags: the tag above the highest one is used, if it is in range; otherwise no tag is available.
+            If Previous > 99999 And Current <= 99999 Then Previous = Current
             If Previous > 99999 Then Previous = 0
 
         End If
@@ -728,10 +729,10 @@ Friend Class CTagRegister
             ' The old index is read before AddTag. AddTag only appends, so this index stays valid.
             OldTagNodeIndex = GetTagRegIndex(OldTag)
             NewTagNodeIndex = AddTag(NewTag, ScenarioPathName, ObjJctType)
-            If OldTagNodeIndex > 0 Then mvarTagNode(OldTagNodeIndex).ChangeChildren(RegisterType, ScenarioPathName, NewTag, NewTagNodeIndex)
+            If OldTagNodeIndex > 0 And OldTag <> NewTag Then mvarTagNode(OldTagNodeIndex).ChangeChildren(RegisterType, ScenarioPathName, NewTag, NewTagNodeIndex)
             ' The old tag is deleted only after its children have moved, because DeleteTag can
             ' remove or relocate nodes, including the new one.
-            Call DeleteTag(OldTag, ScenarioPathName, False)
+            If OldTag <> NewTag Then Call DeleteTag(OldTag, ScenarioPathName, False)
             ' The map is set after DeleteTag, which zeroes the old tag's entry. If OldTag equals
             ' NewTag, this order keeps the entry.
             mvarTagIndexMap(NewTag) = ObjIndex
