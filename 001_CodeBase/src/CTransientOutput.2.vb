@@ -230,6 +230,15 @@ Partial Friend Class CTransientOutput
             WriteLog()
         End If
 
+        ' The opt pump, opt control valve, opt general junction and slurry lists are not
+        ' mapped here; step past their records so the lists after them line up.
+        If ASCIIFile = True Then
+            For I = 1 To NumParamsPerOptPump + NumParamsPerOptCV + NumParamsPerOptGenJct + NumParamsPerSlurry
+                strRecord = LineInput(OutFileNum)
+            Next
+        End If
+        FileRecord = FileRecord + NumParamsPerOptPump + NumParamsPerOptCV + NumParamsPerOptGenJct + NumParamsPerSlurry
+
         ' The fluid lists are read only when there is at least one pure fluid. Otherwise their
         ' arrays are not redimensioned and keep their previous contents.
         If NumPureFluidsInFile > 0 Then
