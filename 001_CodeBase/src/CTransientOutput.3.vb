@@ -570,8 +570,8 @@ Partial Friend Class CTransientOutput
             NumGeneralHeaderLines = NumGeneralHeaderLines + (NumPAmbientTablePairs * 2)
             ReDim Preserve vara(NumGeneralHeaderLines)
             For i = 1 To NumPAmbientTablePairs
-                vara(55 + (i * 2 - 1)) = SystemData.AmbientPressureTable.XValueSolverUnits(i)
-                vara(55 + (i * 2)) = SystemData.AmbientPressureTable.YValueSolverUnits(i, 1)
+                vara(NumGeneralHeaderLines - (NumPAmbientTablePairs * 2) + (i * 2 - 1)) = SystemData.AmbientPressureTable.XValueSolverUnits(i)
+                vara(NumGeneralHeaderLines - (NumPAmbientTablePairs * 2) + (i * 2)) = SystemData.AmbientPressureTable.YValueSolverUnits(i, 1)
             Next i
         End If
 
