@@ -154,8 +154,8 @@ Partial Friend Class CTransientOutput
             NumFluidPramsPerPipe = CommonNumbers.CInteger(tempData(44), False)
             NumFluidPramsPerJct = CommonNumbers.CInteger(tempData(45), False)
         End If
-        If FileVersion = 4 Then
-            ' A version 4 file keeps its cost report counts in records 40 and 41.
+        If FileVersion = 4 AndAlso VersionWritten <> appNumbers.appNumberArrow Then
+            ' A version 4 file without fluid data keeps its cost report counts in records 40 and 41.
             NumParamsPerPipeCostReport = CommonNumbers.CInteger(tempData(40), False)
             NumParamsPerJctCostReport = CommonNumbers.CInteger(tempData(41), False)
         ElseIf FileVersion >= 5 Then
