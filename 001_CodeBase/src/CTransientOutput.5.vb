@@ -407,7 +407,7 @@ Partial Friend Class CTransientOutput
         End If
 
         ' The current file is closed before its path can be deleted or reused.
-        If FileExists(ScenarioMgr.ActiveScenario.TransientOutputFileNameFullPath) Then
+        If FileExists(ScenarioMgr.ActiveScenario.TransientOutputFileNameFullPath) OrElse OutFileNum > 0 Then
             CloseFile()
         End If
 
