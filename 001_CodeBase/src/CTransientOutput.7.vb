@@ -87,12 +87,13 @@ Partial Friend Class CTransientOutput
             sLine = LineInput(OutFileNum)
             FileVersion = CommonNumbers.CInteger(sLine, False)
             If FileVersion >= 7 Then
-                Seek(OutFileNum, 2)
                 sLine = LineInput(OutFileNum)
                 OrigFileAppNum = CommonNumbers.CInteger(sLine, False)
-                Seek(OutFileNum, 3)
                 sLine = LineInput(OutFileNum)
                 OrigFileAppVer = CommonNumbers.CInteger(sLine, False)
+                ' Back to the end of line 1: the header read goes on from record 2.
+                Seek(OutFileNum, 1)
+                sLine = LineInput(OutFileNum)
             End If
         End If
 
