@@ -213,6 +213,7 @@ Partial Friend Class CTransientOutput
         StartingTransWHRecord = 0
         StartingWHSummaryRecord = 0
         StartingDesignAlertRecord = 0
+        StartingForceSetRecord = 0
         StartingCostReportRecord = 0
         NumPointsPerCalculationStep = 0
         NumPointsPerTransWHStep = 0
@@ -395,9 +396,9 @@ Partial Friend Class CTransientOutput
         Dim L As Integer
         Dim ObjIndex As Integer
 
-        ' In EXE_Mode, run-time errors such as a SuggestedIndex past the end of an array, or an
-        ' array never dimensioned, are skipped instead of raised. Outside EXE_Mode they reach the
-        ' caller.
+        ' In EXE_Mode, run-time errors are skipped instead of raised; a SuggestedIndex past the end
+        ' of an array, or an array never dimensioned, is no match and the scan follows. Outside
+        ' EXE_Mode they reach the caller.
         If EXE_Mode Then On Error Resume Next
 
         ObjIndex = 0
@@ -406,7 +407,7 @@ Partial Friend Class CTransientOutput
                 ' SuggestedIndex is a hint checked before the linear scan; 0 or a negative value
                 ' skips it. A wrong hint only costs the scan that follows.
                 If SuggestedIndex > 0 Then
-                    If PipeTags(SuggestedIndex) = Tag Then
+                    If SuggestedTagMatches(PipeTags, SuggestedIndex, Tag) Then
                         Return SuggestedIndex
                     End If
                 End If
@@ -421,7 +422,7 @@ Partial Friend Class CTransientOutput
                 Next L
             Case TransObjTypeEnum.TransObjTypeJct
                 If SuggestedIndex > 0 Then
-                    If JctTags(SuggestedIndex) = Tag Then
+                    If SuggestedTagMatches(JctTags, SuggestedIndex, Tag) Then
                         Return SuggestedIndex
                     End If
                 End If
@@ -434,7 +435,7 @@ Partial Friend Class CTransientOutput
                 Next L
             Case TransObjTypeEnum.TransObjTypePump
                 If SuggestedIndex > 0 Then
-                    If PumpTags(SuggestedIndex) = Tag Then
+                    If SuggestedTagMatches(PumpTags, SuggestedIndex, Tag) Then
                         Return SuggestedIndex
                     End If
                 End If
@@ -447,7 +448,7 @@ Partial Friend Class CTransientOutput
                 Next L
             Case TransObjTypeEnum.TransObjTypeValve
                 If SuggestedIndex > 0 Then
-                    If ValveTags(SuggestedIndex) = Tag Then
+                    If SuggestedTagMatches(ValveTags, SuggestedIndex, Tag) Then
                         Return SuggestedIndex
                     End If
                 End If
@@ -460,7 +461,7 @@ Partial Friend Class CTransientOutput
                 Next L
             Case TransObjTypeEnum.TransObjTypeHex
                 If SuggestedIndex > 0 Then
-                    If HexTags(SuggestedIndex) = Tag Then
+                    If SuggestedTagMatches(HexTags, SuggestedIndex, Tag) Then
                         Return SuggestedIndex
                     End If
                 End If
@@ -473,7 +474,7 @@ Partial Friend Class CTransientOutput
                 Next L
             Case TransObjTypeEnum.TransObjTypeTank
                 If SuggestedIndex > 0 Then
-                    If TankTags(SuggestedIndex) = Tag Then
+                    If SuggestedTagMatches(TankTags, SuggestedIndex, Tag) Then
                         Return SuggestedIndex
                     End If
                 End If
@@ -486,7 +487,7 @@ Partial Friend Class CTransientOutput
                 Next L
             Case TransObjTypeEnum.TransObjTypeOptPipe
                 If SuggestedIndex > 0 Then
-                    If OptPipeTags(SuggestedIndex) = Tag Then
+                    If SuggestedTagMatches(OptPipeTags, SuggestedIndex, Tag) Then
                         Return SuggestedIndex
                     End If
                 End If
@@ -499,7 +500,7 @@ Partial Friend Class CTransientOutput
                 Next L
             Case TransObjTypeEnum.TransObjTypeOptPump
                 If SuggestedIndex > 0 Then
-                    If OptPumpTags(SuggestedIndex) = Tag Then
+                    If SuggestedTagMatches(OptPumpTags, SuggestedIndex, Tag) Then
                         Return SuggestedIndex
                     End If
                 End If
@@ -512,7 +513,7 @@ Partial Friend Class CTransientOutput
                 Next L
             Case TransObjTypeEnum.TransObjTypeOptCV
                 If SuggestedIndex > 0 Then
-                    If OptCVTags(SuggestedIndex) = Tag Then
+                    If SuggestedTagMatches(OptCVTags, SuggestedIndex, Tag) Then
                         Return SuggestedIndex
                     End If
                 End If
@@ -525,7 +526,7 @@ Partial Friend Class CTransientOutput
                 Next L
             Case TransObjTypeEnum.TransObjTypeOptGenJct
                 If SuggestedIndex > 0 Then
-                    If OptGenJctTags(SuggestedIndex) = Tag Then
+                    If SuggestedTagMatches(OptGenJctTags, SuggestedIndex, Tag) Then
                         Return SuggestedIndex
                     End If
                 End If
@@ -540,7 +541,7 @@ Partial Friend Class CTransientOutput
             ' For this type Tag is matched against the pure fluid IDs, not element tags.
             Case TransObjTypeEnum.TransObjTypeChempakIR
                 If SuggestedIndex > 0 Then
-                    If PureFluidID(SuggestedIndex) = Tag Then
+                    If SuggestedTagMatches(PureFluidID, SuggestedIndex, Tag) Then
                         Return SuggestedIndex
                     End If
                 End If
@@ -553,6 +554,12 @@ Partial Friend Class CTransientOutput
                 Next L
         End Select
         Return ObjIndex
+    End Function
+
+    ' In EXE_Mode a hint outside the array, or an array never dimensioned, is no match.
+    Private Function SuggestedTagMatches(ByVal Tags() As Integer, ByVal Index As Integer, ByVal Tag As Integer) As Boolean
+        If EXE_Mode AndAlso (Tags Is Nothing OrElse Index > UBound(Tags)) Then Return False
+        Return Tags(Index) = Tag
     End Function
 
 End Class
