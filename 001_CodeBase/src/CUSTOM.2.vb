@@ -240,9 +240,12 @@ Partial Module CUSTOM
 
         Else
             ' Non-pump layout: a count of 1 followed by the dataset, or a count of 0 alone.
+            DataSetNum = 0
             If JctObj(JctIndex).RawDataFileName <> "None" Then
-                Print(DBOutFileNum, "," & ToSTR(1))
                 DataSetNum = COMPDATA.RawDataManager.GetDataSetIndex(JctObj(JctIndex).RawDataFileName)
+            End If
+            If DataSetNum > 0 Then
+                Print(DBOutFileNum, "," & ToSTR(1))
                 Print(DBOutFileNum, "," & COMPDATA.RawDataManager(DataSetNum). _
                           BuildDataSetData(True))
             Else
@@ -309,9 +312,8 @@ ErrHandler:
 
         'Check if database file exists
         CustomFluidDBIndex = GetDBIndex(GetDBName(UserData_FileName, False))
-        ' Opening for Output creates the file, or empties it if it exists, when the file is
-        ' missing or has no registered index.
-        If Not FileExists(UserData_FileName) Or CustomFluidDBIndex = 0 Then
+        ' Opening for Output creates the file when it is missing.
+        If Not FileExists(UserData_FileName) Then
             'Output database file does not exist - create it
             DBInFileNum = FreeFile()
             FileOpen(DBInFileNum, UserData_FileName, OpenMode.Output)
