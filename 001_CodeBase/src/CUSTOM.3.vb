@@ -159,9 +159,9 @@ NextJctType:
                     FileClose(infh1)
                     FileClose(outfh)
                     ' The temp file replaces the target only for a merge that found source items,
-                    ' or for a removal. With Flag 2 the target is only read, and the exported
-                    ' lines stay in TempFile.
-                    If (NumItems > 0 And Flag = 0) Or Flag = 1 Then
+                    ' or for a removal that found target items. With Flag 2 the target is only
+                    ' read, and the exported lines stay in TempFile.
+                    If (NumItems > 0 And Flag = 0) Or (NumItems1 > 0 And Flag = 1) Then
                         FileCopy(TempFile, TargetFile)
                         Kill(TempFile)
                     End If
@@ -245,9 +245,11 @@ SkipJctType:
         'Error Handling for FileCopyError
         Exit Sub
 FileCopyError:
+        If Flag = 0 Then FileClose(infh)
         FileClose(infh1)
         FileClose(outfh)
-        Resume Next
+        Kill(TempFile)
+        Exit Sub
     End Sub
     Function DBExists(ByVal DBName As String) As Integer
         Dim sFile As String
