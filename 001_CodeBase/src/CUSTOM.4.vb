@@ -332,6 +332,7 @@ Partial Module CUSTOM
             FileClose(DBFileNum)
         Catch excep As Exception
             GetDBName = ""
+            FileClose(DBFileNum)
         End Try
 
     End Function
