@@ -134,6 +134,7 @@ Partial Module CUSTOM
         Dim Filenum As Integer
         Dim j As Integer
 
+        On Error Resume Next
         ' Each call starts a new manager, so costs read earlier are dropped and rebuilt from every
         ' connected database.
         PipeCostDatabase = Nothing
