@@ -346,9 +346,8 @@ ErrorOccurred:
         DBName = GetDBName(UserData_FileName)
         DBIndex = GetDBIndex(DBName)
 
-        ' A missing user file, or one not registered (DBIndex 0), is created empty, so the read
-        ' below always has a file to open.
-        If FileExists(UserData_FileName) = False Or DBIndex = 0 Then
+        ' A missing user file is created empty, so the read below always has a file to open.
+        If FileExists(UserData_FileName) = False Then
             '... database doesn't exist yet, so create it
             FileNum = FreeFile()
             FileOpen(FileNum, UserData_FileName, OpenMode.Output)
