@@ -412,14 +412,21 @@ ErrHandler:
 		End If
 		
 		AddLoss = Nothing
-		' The count returned is the number of list entries, not the count from the Number line.
-		NumberOfItems = TargetList.AFTList.Count
+		' When the list is loaded, the count returned is the number of list entries, not the count from the Number line.
+		If LoadList = True Then
+			NumberOfItems = TargetList.AFTList.Count
+		Else
+			NumberOfItems = I - 1
+		End If
 		ListErrFlag = 0
 		Exit Sub
 		
 ErrHandler: 
 		ListErrFlag = 1
 		NumberOfItems = 0
+		If SourceFileNum = 0 Then
+			FileClose(FileToList)
+		End If
 		
 		AddLoss = Nothing
 		
