@@ -157,7 +157,7 @@ Friend Class CUnitFamily
 
     ''' <summary>
     ''' Later entries move down one slot, so the sorted order has no gaps. Defaults above the
-    ''' removed slot shift down by one. A default equal to the removed slot keeps its number.
+    ''' removed slot shift down by one. A default equal to the removed slot is cleared to 0.
     ''' </summary>
     Public Sub DeleteUnitType(ByRef UnitName As String)
         Dim OldIndex, i As Integer
@@ -185,6 +185,8 @@ Friend Class CUnitFamily
         For c = 0 To 2
             If mvarDefaultUnitIndex(c) > OldIndex Then
                 mvarDefaultUnitIndex(c) = mvarDefaultUnitIndex(c) - 1
+            ElseIf mvarDefaultUnitIndex(c) = OldIndex Then
+                mvarDefaultUnitIndex(c) = 0
             End If
         Next c
     End Sub
@@ -222,7 +224,7 @@ Friend Class CUnitFamily
         For c = 0 To 2
             ' Default names are saved before compaction because the indexes change when entries
             ' are removed.
-            vCustomUnits(c) = mvarUnitType(mvarDefaultUnitIndex(c)).Name
+            vCustomUnits(c) = Me.DefaultUnits(c)
         Next c
 
         CC = 0
