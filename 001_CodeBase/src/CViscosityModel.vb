@@ -27,6 +27,7 @@ Friend Class CViscosityModel
                 Case 3 : mvarNumViscosityConstants = 2
                 Case 2 : mvarNumViscosityConstants = 1
                 Case 1 : mvarNumViscosityConstants = 2
+                Case 5, 6, 7 : mvarNumViscosityConstants = 0
             End Select
             PulpType = 0
             If mvarViscosityModel = 3 Or mvarViscosityModel = 4 Then
@@ -290,6 +291,24 @@ Friend Class CViscosityModel
 
 
             CompareVariableDataString(ActionType, 2, O, 2, RetStr, NN, IPos, ScenarioString, LL, ParentPos, ParentString, SepType, datasource, ScenarioName, 0, False, -999)
+            If ScenarioLines = 3 Or ScenarioLines = 4 Then
+                If ScenarioPulpType > 0 And ParentPulpType > 0 Then
+                    For JJ = 1 To 4
+                        GetStringData(ScenarioString, IPos, SepType, value1, readLen1, True)
+                        GetStringData(ParentString, ParentPos, SepType, value2, readLen2, True)
+                        CompareDataString(ActionType, RetStr, value1, value2, type1, datasource, readLen1, readLen2, 0)
+                    Next JJ
+                    TempNSLData = New CRawDataSet
+                    TempNSLData.ParseDataSetData(ScenarioString, IPos, False)
+                    value1 = TempNSLData.BuildDataSetData(False)
+                    TempNSLData = New CRawDataSet
+                    TempNSLData.ParseDataSetData(ParentString, ParentPos, False)
+                    value2 = TempNSLData.BuildDataSetData(False)
+                    TempNSLData = Nothing
+                    RetStr = RetStr & value1
+                    If value1 <> value2 Then datasource = datasourceEnum.datasourceScenario
+                End If
+            End If
 
         End If
         ' OverallDataSource is only ever raised to scenario here and never set back to parent,
