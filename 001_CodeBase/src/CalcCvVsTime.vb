@@ -572,8 +572,8 @@ Public Class CalcCvVsTime
 
         Next n
 
-        ' Only this handler enables Transfer. Apart from SetUpFormBeforeLoad, the Clear menu item
-        ' is the only place that disables it again.
+        ' Only this handler enables Transfer. SetUpFormBeforeLoad, the Clear menu item and
+        ' ClearCvVsTimeGrid disable it again.
         BTN_Transfer.Enabled = True
 
     End Sub
@@ -677,6 +677,9 @@ Public Class CalcCvVsTime
         SetCvVsTimeGridHeaders()
         LocalCvVsTime.ClearAllXYData()
         LocalCvVsTime.ResetNumYGroups(1)
+        If LocalOpenPctOnly = False Then
+            BTN_Transfer.Enabled = False
+        End If
 
     End Function
 
