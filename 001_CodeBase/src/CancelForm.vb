@@ -57,6 +57,7 @@ Friend Class CancelForm
             .ArrangeForm(False)
             .ShowDialog()
             CurrentOption = .OptChosen
+            .Dispose()
         End With
     End Sub
 
