@@ -169,10 +169,14 @@ Friend Class CgscVariable
         End If
 
         '  redefined the tag index for those objects that have two ends which are selectable
-        LinkIndex = JctIndexFromTag(LinkTag)
+        If ObjectType > 0 Then
+            LinkIndex = JctIndexFromTag(LinkTag)
+        Else
+            LinkIndex = PipeIndexFromTag(LinkTag)
+        End If
 
         '  if two ends can be chosen, check to see if the pipe/junction exists
-        If ObjectIndex = 0 Then
+        If LinkTag <> 0 And LinkIndex = 0 Then
             SetupSolver = False
             If ObjectType > 0 Then
                 ErrorString = ErrorString & vbCrLf & "Junction " & ObjectTag & " is linked to Junction " & LinkTag & " as a Goal Seek & Control variable," & vbCrLf & Indentation & "but doesn't exist in " & "the current scenario. Cannot use it as a Goal Seek & Control variable."
