@@ -46,10 +46,10 @@ Partial Friend Class CheckValveForm
         If CurJctObj.RawDataFileName <> FormJctObj.RawDataFileName And Not EmptyString(CurJctObj.RawDataFileName) Then
             COMPDATA.RawDataManager.RemoveRawDataReference(CurJctObj.RawDataFileName, CurJctObj.Number, COMPDATA.ScenarioMgr.CurrentNumber)
         End If
+        If (FormJctObj.ImageSize <> JctObj(Me.CurrentJctIndex).ImageSize) And JctObj(Me.CurrentJctIndex).Selected Then GraphicsChange = True
+
         CurJctObj.CopyMeFrom(FormJctObj, 2)
         CurJctObj = Nothing
-
-        If (FormJctObj.ImageSize <> JctObj(Me.CurrentJctIndex).ImageSize) And JctObj(Me.CurrentJctIndex).Selected Then GraphicsChange = True
 
         If Me.FormUsage = specwinUsageEnum.specwinUsageNormal Then DoFinalJctSpecXfer(Me.CurrentJctIndex)
 
@@ -149,8 +149,8 @@ Partial Friend Class CheckValveForm
                         ' TransientData(0) holds the closing transient and TransientData(1) the
                         ' opening one.
                         With FormJctObj.JCheckValve.TransientData(0)
-                            ResetMaxGridRowsOnDataLoad(GRD_TransientData_ClosingTransient, .NumDataPoints, 1)
                             .CopyMeFrom(CvvsTimeDialog.LocalCvVsTime)
+                            ResetMaxGridRowsOnDataLoad(GRD_TransientData_ClosingTransient, .NumDataPoints, 1)
                             LoadTransientGridHeaders()
                             For RowLo = 1 To .NumDataPoints
                                 GRD_TransientData_ClosingTransient.TextMatrix(RowLo, 1) = ToSTR(.XValue(RowLo))
@@ -166,8 +166,8 @@ Partial Friend Class CheckValveForm
                         End With
                     Else
                         With FormJctObj.JCheckValve.TransientData(1)
-                            ResetMaxGridRowsOnDataLoad(GRD_TransientData_OpeningTransient, .NumDataPoints, 1)
                             .CopyMeFrom(CvvsTimeDialog.LocalCvVsTime)
+                            ResetMaxGridRowsOnDataLoad(GRD_TransientData_OpeningTransient, .NumDataPoints, 1)
                             LoadTransientGridHeaders()
                             For RowLo = 1 To .NumDataPoints
                                 GRD_TransientData_OpeningTransient.TextMatrix(RowLo, 1) = ToSTR(.XValue(RowLo))
