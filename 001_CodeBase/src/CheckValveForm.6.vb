@@ -164,7 +164,7 @@ Partial Friend Class CheckValveForm
 				End If
 			End If
 			
-			If RawData.YValue(myIndex, 1) > GetSpecialOutputFlags(0, True) Then
+			If RawData.YValue(myIndex, 3) > GetSpecialOutputFlags(0, True) Then
 				GRD_LossMultiplier.TextMatrix(myIndex, 4) = ToSTR(RawData.YValue(myIndex, 3))
 			Else
 				GRD_LossMultiplier.TextMatrix(myIndex, 4) = ""
@@ -178,7 +178,7 @@ Partial Friend Class CheckValveForm
 				End If
 			End If
 			
-			If RawData.YValue(myIndex, 1) > GetSpecialOutputFlags(0, True) Then
+			If RawData.YValue(myIndex, 5) > GetSpecialOutputFlags(0, True) Then
 				GRD_LossMultiplier.TextMatrix(myIndex, 6) = ToSTR(RawData.YValue(myIndex, 5))
 			Else
 				GRD_LossMultiplier.TextMatrix(myIndex, 6) = ""
@@ -192,7 +192,7 @@ Partial Friend Class CheckValveForm
 				End If
 			End If
 			
-			If RawData.YValue(myIndex, 1) > GetSpecialOutputFlags(0, True) Then
+			If RawData.YValue(myIndex, 7) > GetSpecialOutputFlags(0, True) Then
 				GRD_LossMultiplier.TextMatrix(myIndex, 8) = ToSTR(RawData.YValue(myIndex, 7))
 			Else
 				GRD_LossMultiplier.TextMatrix(myIndex, 8) = ""
