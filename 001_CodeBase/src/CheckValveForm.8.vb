@@ -565,7 +565,7 @@ get_out:
         If Len(TXT_DiskInertia.Text) > 0 Then
             ' Zero is allowed for inertia, unlike area, weight and distance to the center of
             ' gravity, which must be above zero.
-            If CSingle(TXT_DiskInertia.Text) < 0 Then
+            If Not IsNumeric(TXT_DiskInertia.Text) OrElse CSingle(TXT_DiskInertia.Text) < 0 Then
                 ErrString = "Disk Inertia must be greater than or equal to zero."
                 ' The entry is only warned about: the text stays in the box, and focus returns
                 ' with the text selected only while the box is enabled and visible.
@@ -586,7 +586,7 @@ get_out:
 
         'Must be greater than zero
         If Len(TXT_DiskArea.Text) > 0 Then
-            If CSingle(TXT_DiskArea.Text) <= 0 Then
+            If Not IsNumeric(TXT_DiskArea.Text) OrElse CSingle(TXT_DiskArea.Text) <= 0 Then
                 ErrString = "Disk Area must be greater than zero."
                 MsgBox(ErrString, MsgBoxStyle.Exclamation + MsgBoxStyle.OKOnly, AFTAppName)
                 With TXT_DiskArea
@@ -605,7 +605,7 @@ get_out:
 
         'Must be greater than zero
         If Len(TXT_DiskWeight.Text) > 0 Then
-            If CSingle(TXT_DiskWeight.Text) <= 0 Then
+            If Not IsNumeric(TXT_DiskWeight.Text) OrElse CSingle(TXT_DiskWeight.Text) <= 0 Then
                 ErrString = "Disk Weight must be greater than zero."
                 MsgBox(ErrString, MsgBoxStyle.Exclamation + MsgBoxStyle.OKOnly, AFTAppName)
                 With TXT_DiskWeight
@@ -624,7 +624,7 @@ get_out:
 
         'Must be greater than zero
         If Len(TXT_LengthToCG.Text) > 0 Then
-            If CSingle(TXT_LengthToCG.Text) <= 0 Then
+            If Not IsNumeric(TXT_LengthToCG.Text) OrElse CSingle(TXT_LengthToCG.Text) <= 0 Then
                 ErrString = "Distance to disk center of gravity must be greater " & _
                  "than zero."
                 MsgBox(ErrString, MsgBoxStyle.Exclamation + MsgBoxStyle.OKOnly, AFTAppName)
@@ -645,7 +645,7 @@ get_out:
         'Must be greater than/equal to zero
         If Len(TXT_SpringConstant.Text) > 0 Then
             'set the Spring Constant to zero as is close to zero (See bug #540)
-            If CSingle(TXT_SpringConstant.Text) <= 0.000001 Then
+            If IsNumeric(TXT_SpringConstant.Text) AndAlso CSingle(TXT_SpringConstant.Text) <= 0.000001 Then
                 ' Any entry at or below 1e-6, negative ones included, is rewritten as 0.0 before
                 ' the sign check. For example, "-5" and "0.0000005" both become "0.0". A zero
                 ' spring constant also clears the closed torque, because a torque above 1e-6 with
@@ -654,7 +654,7 @@ get_out:
                 If Len(TXT_ValveClosedTorque.Text) > 0 Then TXT_ValveClosedTorque.Text = ""
             End If
 
-            If CSingle(TXT_SpringConstant.Text) < 0 Then
+            If Not IsNumeric(TXT_SpringConstant.Text) OrElse CSingle(TXT_SpringConstant.Text) < 0 Then
                 ErrString = "Spring Constant must be greater than or equal to zero."
                 MsgBox(ErrString, MsgBoxStyle.Exclamation + MsgBoxStyle.OKOnly, AFTAppName)
                 With TXT_SpringConstant
@@ -674,7 +674,7 @@ get_out:
         'Must be greater than zero
         If Len(TXT_ValveClosedTorque.Text) > 0 Then
             'set the spring torque to zero if less than a tolerance (See bug #540)
-            If CSingle(TXT_ValveClosedTorque.Text) <= 0.000001 Then
+            If IsNumeric(TXT_ValveClosedTorque.Text) AndAlso CSingle(TXT_ValveClosedTorque.Text) <= 0.000001 Then
                 ' The same snapping applies to the torque. For example, "-2" or "0.0000001"
                 ' becomes "0.0", so the checks below compare against exactly zero.
                 TXT_ValveClosedTorque.Text = "0.0"
@@ -683,7 +683,7 @@ get_out:
 
 
             'if the Spring Constant is zero, then the Valv Closed torque must be too!
-            If CSingle(TXT_SpringConstant.Text) < 0.000001 And _
+            If IsNumeric(TXT_SpringConstant.Text) AndAlso CSingle(TXT_SpringConstant.Text) < 0.000001 AndAlso IsNumeric(TXT_ValveClosedTorque.Text) AndAlso _
               CSingle(TXT_ValveClosedTorque.Text) > 0.000001 Then
                 ' The two fields are paired: a spring constant below 1e-6 allows a torque of at
                 ' most 1e-6. For example, spring constant 0.0 with torque 3 shows this message.
@@ -700,7 +700,7 @@ get_out:
             End If
 
 
-            If CSingle(TXT_ValveClosedTorque.Text) < 0 Then
+            If Not IsNumeric(TXT_ValveClosedTorque.Text) OrElse CSingle(TXT_ValveClosedTorque.Text) < 0 Then
                 ErrString = "Spring torque when valve is closed must be greater " & _
                  "than or equal to zero."
                 MsgBox(ErrString, MsgBoxStyle.Exclamation + MsgBoxStyle.OKOnly, AFTAppName)
