@@ -261,7 +261,7 @@ Partial Friend Class CheckValveForm
         With Me
             ' Every keystroke stores the axis value and enables the update button. The graph is
             ' redrawn only when that button is pressed.
-            .FormJctObj.SpecificJunctionType.MaxGraphX = CSingle(.TXT_MaxAxisValue.Text, False, False)
+            If IsNumeric(.TXT_MaxAxisValue.Text) Or Len(.TXT_MaxAxisValue.Text) = 0 Then .FormJctObj.SpecificJunctionType.MaxGraphX = CSingle(.TXT_MaxAxisValue.Text, False, False)
             .BTN_UpdateGraph.Enabled = True
         End With
     End Sub

@@ -554,7 +554,7 @@ Partial Friend Class CheckValveForm
     Private Sub BTN_UpdateGraph_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTN_UpdateGraph.Click
         'handles button for user to click to update junction loss multiplier graph
         '
-        FormJctObj.SpecificJunctionType.MaxGraphX = CSingle(TXT_MaxAxisValue.Text)
+        If IsNumeric(TXT_MaxAxisValue.Text) Then FormJctObj.SpecificJunctionType.MaxGraphX = CSingle(TXT_MaxAxisValue.Text)
         Call DisplaySpecWinCurveData(Me, FormJctObj, 0)
     End Sub
 

@@ -388,7 +388,7 @@ EventExitSub:
 	End Sub
 	
 	Private Sub BTN_UpdateGraph_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_UpdateGraph.Click
-		FormJctObj.SpecificJunctionType.MaxGraphX = CSingle(TXT_MaxAxisValue.Text)
+		If IsNumeric(TXT_MaxAxisValue.Text) Then FormJctObj.SpecificJunctionType.MaxGraphX = CSingle(TXT_MaxAxisValue.Text)
 		DisplaySpecWinCurveData((Me), FormJctObj, 0)
 	End Sub
 	
@@ -415,7 +415,7 @@ EventExitSub:
 	End Sub
 	
 	Private Sub TXT_MaxAxisValue_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles TXT_MaxAxisValue.TextChanged
-		FormJctObj.SpecificJunctionType.MaxGraphX = CSingle(TXT_MaxAxisValue.Text)
+		If IsNumeric(TXT_MaxAxisValue.Text) Or Len(TXT_MaxAxisValue.Text) = 0 Then FormJctObj.SpecificJunctionType.MaxGraphX = CSingle(TXT_MaxAxisValue.Text)
 		BTN_UpdateGraph.Enabled = True
 	End Sub
 	

@@ -270,7 +270,7 @@ Partial Friend Class VenturiForm
                                       ByVal eventArgs As System.EventArgs) Handles BTN_UpdateGraph.Click
         'Updates the graph, based on the values entered for the maximum X axis value
 
-        FormJctObj.SpecificJunctionType.MaxGraphX = CSingle(TXT_MaxAxisValue.Text)
+        If IsNumeric(TXT_MaxAxisValue.Text) Then FormJctObj.SpecificJunctionType.MaxGraphX = CSingle(TXT_MaxAxisValue.Text)
         DisplaySpecWinCurveData(Me, FormJctObj, 0)
 
     End Sub
@@ -289,7 +289,7 @@ Partial Friend Class VenturiForm
         With FormJctObj
             ' The new maximum is stored on every keystroke, but the graph is only redrawn when
             ' BTN_UpdateGraph is pressed.
-            .SpecificJunctionType.MaxGraphX = CSingle(TXT_MaxAxisValue.Text)
+            If IsNumeric(TXT_MaxAxisValue.Text) Or Len(TXT_MaxAxisValue.Text) = 0 Then .SpecificJunctionType.MaxGraphX = CSingle(TXT_MaxAxisValue.Text)
         End With
         BTN_UpdateGraph.Enabled = True
 
