@@ -36,13 +36,13 @@ Partial Module ComponentArraysMod
             SlashLoc = InStr(FracNPSString, Slash)
             'Get the remaining characters after the space
             Dim FractionString As String
-            FractionString = Right(FracNPSString, Len(FracNPSString) - SpaceLoc - 1)
+            FractionString = Right(FracNPSString, Len(FracNPSString) - SpaceLoc)
             'Find "x/y" case and replace with input value
             If SlashLoc > 0 Then
                 NewString = NewString & FractionString
             Else
-                'Nothing more needs to be done.  This is the "x" case to the null strings
-                NewString = NewString & Slash & FractionString
+                'Add the unit numerator.  This is the "x" case to the null strings
+                NewString = NewString & "1" & Slash & FractionString
             End If
         Else
             'If there is no space, then we check the string for a slash
