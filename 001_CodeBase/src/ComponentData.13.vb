@@ -205,6 +205,10 @@ Partial Module ComponentData
         ''' keeping its old rows.
         ''' </summary>
         Friend Sub CopyMeFrom(ByRef OtherPFAParamStruct As PFAParamsStruct)
+            If Me.DataTableForPFA IsNot Nothing AndAlso Me.DataTableForPFA Is OtherPFAParamStruct.DataTableForPFA Then
+                ' The table is shared with the source, so this instance gets its own new table.
+                Me.DataTableForPFA = Nothing
+            End If
             InitializeDataTable()
 
             'copy back members
@@ -245,6 +249,9 @@ Partial Module ComponentData
             Me.PFAStepsToEliminateWHTransients = OtherPFAParamStruct.PFAStepsToEliminateWHTransients
             Me.PFAScenarioRPM = OtherPFAParamStruct.PFAScenarioRPM
             Me.PFAScenarioFreq = OtherPFAParamStruct.PFAScenarioFreq
+            Me.MinNumFequencySamples = OtherPFAParamStruct.MinNumFequencySamples
+            Me.MaxSimulationTime = OtherPFAParamStruct.MaxSimulationTime
+            Me.MaxSimulationTimeUnits = OtherPFAParamStruct.MaxSimulationTimeUnits
 
             ' After InitializeDataTable, only the source's table can be Nothing here.
             If Me.DataTableForPFA IsNot Nothing AndAlso OtherPFAParamStruct.DataTableForPFA IsNot Nothing Then
@@ -295,7 +302,7 @@ Partial Module ComponentData
                     If Me.PFAPulseMagnitudeType = 0 Then 'pfaAutomatic
                         OutString = OutString & vbCrLf & "Magnitude = " & "Automatic"
                     Else
-                        OutString = OutString & vbCrLf & "Magnitude = " & CStr(If(Me.PFAUserPulseMagnitudeValue > 0, Me.PFAUserPulseMagnitudeValue & " m3/hr", "Undefined"))
+                        OutString = OutString & vbCrLf & "Magnitude = " & CStr(If(Me.PFAUserPulseMagnitudeValue > 0, Me.PFAUserPulseMagnitudeValue & " " & Me.PFAPulseMagnitudeUnits, "Undefined"))
                     End If
                     Retval = OutString
 
