@@ -119,7 +119,7 @@ Partial Module ComponentData
         Dim DownJct As Integer
     End Structure
     ''' <summary>
-    ''' The codes are not contiguous: 9, 10, 14 to 19, 25, 28 and 29 are unused. Take a member's
+    ''' The codes are not contiguous: 9, 10, 14 to 19, 28 and 29 are unused. Take a member's
     ''' code from its stated value, not from its position in this list.
     ''' </summary>
     Friend Enum objtypesEnum
@@ -140,7 +140,7 @@ Partial Module ComponentData
         objtypeHexSummary = 22
         objtypeValveSummary = 23
         objtypeCostReport = 24
-        objtypePipeHTOutput = 30 'Must be here for documentation generate (AFTDoc class) to work
+        objtypePipeHTOutput = 25 'Must be here for documentation generate (AFTDoc class) to work
         objtypeTankSummary = 26
         objtypeSlurryOutput = 27
         objtypeDatabase = 30
