@@ -202,8 +202,8 @@ Partial Module ComponentData
 
             Case FileIO_Mod.APIParameterEnums.REFP_PIPE_NAME, FileIO_Mod.APIParameterEnums.REFP_JCT_PIPE_NAME
                 ParamInfo.DataType = "Single"
-                ParamInfo.ChangeParamEquivalentID = ChangeParamsEnum.prmPipeDesignFctHT
-                ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypePipe, ChangeParamsEnum.prmPipeDesignFctHT)
+                ParamInfo.ChangeParamEquivalentID = ChangeParamsEnum.prmPipeName
+                ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypePipe, ChangeParamsEnum.prmPipeName)
                 If ValidObject = True Then
                     ParamInfo.Value = PipeObj(ObjInfo.Index).Name
                     ParamInfo.Units = GetParameterUnits(ParamInfo.ChangeParamEquivalentID)
@@ -1718,7 +1718,7 @@ Partial Module ComponentData
                 ParamInfo.ChangeParamEquivalentID = ChangeParamsEnum.prmJctSprayLossValue
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypePipe, ChangeParamsEnum.prmJctSprayLossValue)
                 If ValidObject = True Then
-                    With JctObj(ObjInfo.Index).JScreen
+                    With JctObj(ObjInfo.Index).JSpray
                         If .LossType = LossTypeEnum.KConstant Or .LossType = LossTypeEnum.CdAConstant Then
                             ParamInfo.Value = CStr(.LossValue)
                             ParamInfo.Units = GetParameterUnits(ParamInfo.ChangeParamEquivalentID)
@@ -2045,7 +2045,7 @@ Partial Module ComponentData
                 ParamInfo.ChangeParamEquivalentID = ChangeParamsEnum.prmJctVenturiLossValue
                 ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypePipe, ChangeParamsEnum.prmJctVenturiLossValue)
                 If ValidObject Then
-                    With JctObj(ObjInfo.Index).JValve
+                    With JctObj(ObjInfo.Index).JVenturi
                         ' No Case Else. Only K table and K constant assign Value and Units; any
                         ' other loss type leaves both as the caller passed them.
                         Select Case .LossType
@@ -2132,10 +2132,9 @@ Partial Module ComponentData
                         ' below leaves it at the enum's zero value, and that value is then stored
                         ' as the equivalent change parameter and used to look up the display name.
                         Dim LocalParm As ChangeParamsEnum
-                        ' This read of JctType is not guarded by ValidObject. For these two IDs in
-                        ' a supported application, ObjInfo.Index must index JctObj even when the
-                        ' object was judged incompatible, or the array access fails before the
-                        ' ValidObject test on the next lines.
+                        ' JctType is read only for a valid object; for an incompatible object
+                        ' LocalParm keeps the enum's zero value.
+                        If ValidObject Then
                         Select Case JctObj(ObjInfo.Index).JctType
                             Case JctTypeEnum.abruptAreaChange
                                 LocalParm = ChangeParamsEnum.prmJctAChangeCdA
@@ -2158,6 +2157,7 @@ Partial Module ComponentData
                             Case JctTypeEnum.Venturi
                                 LocalParm = ChangeParamsEnum.prmJctVenturiCdA
                         End Select
+                        End If
                         ParamInfo.DataType = "Single"
                         ParamInfo.ChangeParamEquivalentID = LocalParm
                         ParamInfo.Name = GetChangeParamText(objtypesEnum.objtypeJct, LocalParm)
