@@ -19,8 +19,11 @@ Friend Class ControlStateCollection
     Friend Sub Add(ByVal c As System.Windows.Forms.Control, ByVal props() As String)
         ' Path runs from the outermost parent down, e.g. form 0, panel 3, control 1 gives "0.3.1".
         Dim s As String = getFulltabindex(c, c.TabIndex)
-        ' Duplicate paths get a time suffix so List.Add does not throw.
+        ' Duplicate paths get a time suffix, extended until unique, so List.Add does not throw.
         If List.ContainsKey(s) Then s &= "." & Now.ToBinary.ToString
+        While List.ContainsKey(s)
+            s &= ".1"
+        End While
         List.Add(s, New ControlState(c, props))
     End Sub
     Function getFulltabindex(ByVal c As System.Windows.Forms.Control, ByVal s As String) As String
