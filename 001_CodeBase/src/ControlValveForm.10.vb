@@ -522,7 +522,7 @@ Partial Friend Class ControlValveForm
             Call EnableTextBox(TXT_LossSourceFixed, True, False, False)
             Call EnableTextBox(TXT_Xt, True, False, False)
 
-            With TXT_Loss
+            With TXT_LossSourceFixed
                 ' Focus is not moved while the form is loading, and never onto a disabled or
                 ' hidden box.
                 If .Enabled And .Visible And Not LoadFlag Then .Focus()
