@@ -590,11 +590,10 @@ Partial Friend Class ControlValveForm
 
             .PctDependentValuesFailure = GetOption(FRM_FailureTransientData, 0)
 
-            ' This runs after the control units block, so with percent-dependent failure values
-            ' TransientData(1) ends up in Percent even if the control branch gave it other units.
-            ' It also needs TransientData to hold at least three entries.
+            ' This runs after the control units block and, with percent-dependent failure values,
+            ' sets only the failure transient, TransientData(2), to Percent. It also needs
+            ' TransientData to hold at least three entries.
             If .PctDependentValuesFailure = 1 Then
-                .TransientData(1).YUnits(1) = "Percent"
                 .TransientData(2).YUnits(1) = "Percent"
 
             End If
