@@ -731,6 +731,17 @@ Public Class JunctionFormsTests
         Assert.InRange(PipeResults(1).Vel1, 2.93, 2.99)
     End Sub
 
+    ' The pipe constraint types for a minimum pressure drop, stagnation and static, are minimum
+    ' limits, as the sizing's design requirements show them.
+    <Fact>
+    Public Sub PipePressureDropMinimumsAreMinimumLimits()
+        For Each TypeID As Integer In {CConstraintManager.pipeconstEnums.CNPIPE_MIN_DPO, CConstraintManager.pipeconstEnums.CNPIPE_MIN_DP}
+            Dim TypeIndex As Integer = PipeConstraints.GetConstrintIndexFromID(TypeID)
+            Assert.InRange(TypeIndex, 1, PipeConstraints.NumConstraintTypes)
+            Assert.Equal("Minimum", GetConstraintMaxMinText(PipeConstraints.ConstraintMinMax(TypeIndex)))
+        Next
+    End Sub
+
     ' A compressor's Constraints window opens on its Constraint Sets page; a set "Rise" of a
     ' maximum stagnation pressure rise of 33.3 psid made there is stored and offered in the
     ' compressor's window, which takes it.
