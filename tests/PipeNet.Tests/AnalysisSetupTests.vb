@@ -460,6 +460,22 @@ Public Class AnalysisSetupTests
         Assert.InRange(PipeResults(1).Mdot, 0.051672 * 0.999, 0.051672 * 1.001)
     End Sub
 
+    ' Goal seek in use with a negative relative finite difference step: its numerical controls
+    ' are undefined, not user defined.
+    <Fact>
+    Public Sub GoalSeekNumericalControlsWithANegativeStepAreUndefined()
+        BuildTwoPressureModel()
+        ' Goal seek is a licensed module: the test starts behind its check.
+        FORMMDI.gscAccess = gscAccessEnum.gscAccessUse
+        Dim Kept As Double = GSCData.DOTCtrlData(9).ParamVal
+        GSCData.DOTCtrlData(9).ParamVal = -0.001
+        Try
+            Assert.Equal(AnalysisSetup.Status.Undefined, New AnalysisSetup.GoalSeekData().Status(AnalysisSetup.Section.GSC_NumericalControls))
+        Finally
+            GSCData.DOTCtrlData(9).ParamVal = Kept
+        End Try
+    End Sub
+
     ' The two-pressure model's pipe carries the hand flow, 4.41E-4 lbm/sec, of air at about
     ' 0.0757 lbm/ft3 through 0.05 ft (0.0019635 ft2): 4.41E-4 / (0.0757 x 0.0019635) = 2.97 ft/s.
     ' A design alert of at most 1 ft/s velocity on the pipe is shown after a run, its inlet and
