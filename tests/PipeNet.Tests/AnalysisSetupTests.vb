@@ -498,6 +498,29 @@ Public Class AnalysisSetupTests
         Assert.Empty(Dialogs.Messages)
     End Sub
 
+    ' A model saved with three design alert sets, the second damaged in the file (its parameter
+    ' count left out), opens with the first and the third.
+    <Fact>
+    Public Sub ReopenedModelKeepsTheDesignAlertSetsAroundADamagedOne()
+        BuildTwoPressureModel()
+        For Each Name As String In {"A", "B", "C"}
+            DesignAlertMgr.CreateNewDASet(Name, COMPDATA.objtypesEnum.objtypePipe, CDesignAlertSet.actiontypeEnum.actiontypeAny_OR)
+        Next
+        SystemData.ProjectFluid(1).FluidType = FluidTypeEnum.FluidTypeArrowSingle
+        Dim ModelFile As String = TempFile("DesignAlerts.aro")
+        Dialogs.AnswerFile(ModelFile)
+        FORMMDI.MNU_FileSaveAs()
+        FORMMDI.MNU_FileNew()
+        Dim Latin1 As System.Text.Encoding = System.Text.Encoding.GetEncoding(28591)
+        Dim Saved As String = IO.File.ReadAllText(ModelFile, Latin1)
+        Dim Damaged As String = System.Text.RegularExpressions.Regex.Replace(Saved, "(Densign Alert Set 2 =[^\r\n]*,)0(\r?\n)", "$1$2")
+        Assert.NotEqual(Saved, Damaged)
+        IO.File.WriteAllText(ModelFile, Damaged, Latin1)
+        WorkspaceScenarioTests.KeepTheModelsFluid()
+        FORMMDI.MNU_FilePrevious(1)
+        Assert.Equal({"A", "C"}, Enumerable.Range(1, DesignAlertMgr.NumDesignAlertSets).Select(Function(i) DesignAlertMgr.DesignAlertSet(i).DASetName))
+    End Sub
+
     ' A branch J3 between the two-pressure model's junctions, joined by two laminar pipes like
     ' pipe 1 but 500 ft long: equal flows give P3^2 = (14.8^2 + 14.7^2) / 2, P3 = 14.750 psia. An
     ' alert of at most 14.7 psia static pressure made and checked from the branch window marks
