@@ -1131,6 +1131,24 @@ Public Class JobTests
         Assert.Equal(0.05!, PipeObj(1).ID)
     End Sub
 
+    ' A dead end's sizing level (cost report only) is saved with the model and read back.
+    <Fact>
+    Public Sub SavedDeadEndKeepsItsSizingLevel()
+        Dim Api As New AFTAPI.AFTAPIService
+        Assert.Equal("", Api.AFTAPIAddJctByCoords(JunctionTypeEnum.PRESSURE_KNOWN, 1, 100, 100))
+        Assert.Equal("", Api.AFTAPIAddJctByCoords(JunctionTypeEnum.DEAD_END, 2, 400, 100))
+        Assert.Equal("", Api.AFTAPIAddPipe(1, 1, 2))
+        AutoConnectAll(False)
+        JctObj(JctIndexFromTag(2)).JDeadEnd.OptimizeFlag = optlevelEnum.optlevelCostReportOnly
+        Dim ModelFile As String = TempFile("DeadEnd.aro")
+        Dialogs.AnswerFile(ModelFile)
+        FORMMDI.MNU_FileSaveAs()
+
+        FORMMDI.MNU_FileNew()
+        FORMMDI.MNU_FilePrevious(1)
+        Assert.Equal(optlevelEnum.optlevelCostReportOnly, CType(JctObj(JctIndexFromTag(2)).JDeadEnd.OptimizeFlag, optlevelEnum))
+    End Sub
+
     <Fact>
     Public Sub BatchRunSolvesASavedModel()
         BuildTwoPressureModel()
