@@ -42,6 +42,25 @@ Public Class JunctionFormsTests
         Assert.Equal(15.5!, JctObj(J).JPresKnown.Pressure)
     End Sub
 
+    ' Junction 1 renumbered 7 in its window: a valve's event at junction 1 goes with it.
+    <Fact>
+    Public Sub RenumberedJunctionKeepsTheEventsAtIt()
+        BuildTwoPressureModel()
+        Dim V As Integer = AddJunctionBetween(JunctionTypeEnum.VALVE)
+        Dim Valve As CJctValve = JctObj(V).JValve
+        Valve.AbsoluteTime = TransientTypeEnum.TransientTypeSingleEvent
+        Valve.EventParameter(0) = eventEnum.eventJctDiffPress
+        Valve.EventFirstObject(0) = 1
+        Dim J As Integer = JctIndexFromTag(1)
+        Dialogs.Answer(Of PressureJctForm)(Sub(f)
+                                               f.TXT_JctNumber.Text = "7"
+                                               f.BTN_OK.PerformClick()
+                                           End Sub)
+        OpenJunctionWindow(J)
+        Assert.Equal(7, JctObj(J).Number)
+        Assert.Equal(7, Valve.EventFirstObject(0))
+    End Sub
+
     <Fact>
     Public Sub BranchWindowOkStoresTheElevationAndCancelLeavesIt()
         BuildTwoPressureModel()
