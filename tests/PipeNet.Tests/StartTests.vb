@@ -152,6 +152,21 @@ Public Class StartTests
         End Try
     End Sub
 
+    ' A [SEARCH PATHS] entry naming a folder that exists but does not yet hold a file the program may
+    ' make there (AllowNonExistentFile, as for the INI and user data): that folder is taken, as entry
+    ' 1, and the process's working folder stays where it was.
+    <Fact>
+    Public Sub SearchPathFolderWithoutTheFileIsTakenForAFileToBeMade()
+        Dim Folder As String = IO.Directory.CreateDirectory(IO.Path.Combine(TempFolder, "SearchPath")).FullName
+        Dim WorkingFolder As String = Environment.CurrentDirectory
+        Dim Paths As New CPathObj
+        Paths.SetUpPathObj("USERDATA", "NotMadeYet.dat", IO.Path.Combine(TempFolder, "NoSuchFolder"))
+        Paths.FullPathString = Folder
+        Assert.Equal(1, Paths.FindPathToFile(1, True))
+        Assert.Equal(Folder, Paths.CurrentPath)
+        Assert.Equal(WorkingFolder, Environment.CurrentDirectory)
+    End Sub
+
     ' The start-up window offers the user's recent model (the sample beside the program), and
     ' picked there it opens as by File > Open: its three junctions and two pipes, its name, its
     ' folder the current one. The steps are StartForm_Load's with the start-up window asked for.
