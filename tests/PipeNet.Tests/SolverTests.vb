@@ -498,6 +498,17 @@ Public Class SolverTests
         Assert.InRange(Eff(1), 99.999, 100.001)
     End Sub
 
+    ' The compressors of ControlledCompressorsInParallelHoldTheirDischargePressure take the gas's
+    ' density at their discharge, the junction end of pipe 2: 17 psia and 562.24 R stagnation,
+    ' 0.0676 lbm/s through 0.1 ft (Mach 0.0912), hand (ideal gas, R 53.353 ft-lbf/lbm-R): 0.081608
+    ' lbm/ft3 stagnation, 0.081269 static. Pipe 2's far end, at 16 psia, holds 0.0765 to 0.0768.
+    <Fact>
+    Public Sub CompressorTakesTheDensityAtItsDischarge()
+        ControlledCompressorsInParallelHoldTheirDischargePressure()
+
+        Assert.InRange(JctObj(JctIndexFromTag(2)).JPump.getDensity(2), 0.081269 * 0.995, 0.081608 * 1.005)
+    End Sub
+
     ' Heat exchanger, K 5 and heat in 3 Btu/s on its window: its outlet takes T1 + Q/(mdot cp) (cp =
     ' 3.5 R = 0.23997 Btu/lbm-R, ratio 1.4), and pipe 2 carries the gas at that temperature. Hand
     ' (pipe 2 solved at the outlet temperature): mdot = 0.102485 lbm/s (Re 107090 and 91560, f
