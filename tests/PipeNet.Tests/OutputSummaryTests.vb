@@ -734,6 +734,37 @@ Public Class OutputSummaryTests
         Assert.Equal({"", "", "", "", "30", "deg. F", "", ""}, Cells(3))
     End Sub
 
+    ' A heat exchanger whose base area is picked as Upstream Pipe Area Reduced in its window and
+    ' its Specified Heat Rate In typed as 2.5 Btu/s, with Base Area and Heat Rate ticked for the
+    ' heat exchangers in the Model Data Control: the row shows the reduced pipe under Base Area and
+    ' the heat rate under its own quantity.
+    <Fact>
+    Public Sub ModelDataShowsAReducedPipeBaseAreaInItsColumn()
+        BuildLine({JunctionTypeEnum.PRESSURE_KNOWN, JunctionTypeEnum.HEAT_EXCH, JunctionTypeEnum.PRESSURE_KNOWN}, {20, 20})
+        SetInWindow(Of HexForm)(2, Sub(f)
+                                       f.CMB_BaseAreaType.SelectedIndex = f.CMB_BaseAreaType.AFTListGetIndex(BaseAreaTypeEnum.baseareaUpstreamReduced)
+                                       f.TXT_Thermal_HeatFlowIn.Text = "2.5"
+                                       f.CMB_ThermalUnits_HeatFlowIn.Text = "Btu/s"
+                                       f.BTN_OK.PerformClick()
+                                   End Sub)
+        Dim Headers() As String = {"Base Area", "Base Area Units", "Heat Rate", "Heat Rate Units"}
+        Dialogs.Answer(Of InputPreferenceForm)(Sub(f)
+                                                   f.CMB_JunctionTypes.SelectedIndex = f.CMB_JunctionTypes.AFTListGetIndex(JunctionTypeEnum.HEAT_EXCH)
+                                                   For k As Integer = 0 To f.LST_JctInputs.Items.Count - 1
+                                                       If Headers.Contains(f.LST_JctInputs.GetItemText(f.LST_JctInputs.Items(k))) Then f.LST_JctInputs.SetItemChecked(k, True)
+                                                   Next
+                                                   f.BTN_OK.PerformClick()
+                                               End Sub)
+
+        FORMMDI.MNU_ViewModelData()
+        FORMMDI.SetActiveForm(FORMInput)
+
+        Assert.Empty(Dialogs.Messages)
+        Dim Grid As RENVEVIAGrid = FORMInput.GRDLST_JunctionInput.Single(Function(g) CInt(g.Parent.Tag) = JunctionTypeEnum.HEAT_EXCH)
+        Dim Row As Integer = Enumerable.Range(1, Grid.Rows - 1).First(Function(r) Grid.TextMatrix(r, 0) = "2")
+        Assert.Equal({"Upstream Pipe Reduced", "", "2.5", "Btu/s"}, Headers.Select(Function(h) Grid.TextMatrix(Row, Enumerable.Range(1, Grid.Cols - 1).First(Function(c) Grid.TextMatrix(0, c).Replace(vbCrLf, " ") = h))))
+    End Sub
+
     ' The chain model with the compressor J2, the valve J3, the heat exchanger J4 and the tank J6
     ' unticked in the Output Control's Show Pipes/Jcts list, then run: the Valve Summary lists the
     ' PRV J5 alone, and the Compressor/Fan, Heat Exchanger and Tank Summary pages are gone, as the
