@@ -344,6 +344,37 @@ Public Class PipeFormsTests
         Next
     End Sub
 
+    ' Area ratio 0.50 picked for an abrupt Contraction to Smaller Area, then Expansion to Pipe Area
+    ' chosen: the ratio stays 0.50 (it is in both lists) and K on the pipe's velocity is Borda-Carnot's
+    ' (A_pipe/A_small - 1)^2 = (1/0.5 - 1)^2 = 1.0, not that of the list's last ratio 0.95 (0.0028).
+    <Fact>
+    Public Sub AreaRatioIsKeptWhenTheAreaChangeTypeIsSwitched()
+        BuildTwoPressureModel()
+        Dim Ratio As String = ""
+        Dim K As Single = -1
+        Dialogs.Answer(Of PipeForm)(
+            Sub(frm)
+                ShowTabOf(frm.BTN_Losses, frm.TAB_Specs)
+                frm.BTN_Losses.PerformClick()
+                frm.BTN_OK.PerformClick()
+            End Sub)
+        Dialogs.Answer(Of AddLossPipeForm)(
+            Sub(frm)
+                ShowTabOf(frm.BTN_AddLoss, frm.TAB_Losses)
+                frm.OPT_AreaChangeType_Cont_to_SmallArea.Checked = True
+                frm.CMB_AreaChangeAreaRatio.SelectedIndex = frm.CMB_AreaChangeAreaRatio.FindStringExact("0.50")
+                frm.OPT_AreaChangeType_Exp_to_PipeArea.Checked = True
+                Ratio = frm.CMB_AreaChangeAreaRatio.Text
+                K = CSng(frm.LBL_LossK_AreaChanges.Text)
+                frm.BTN_Cancel.PerformClick()
+            End Sub)
+        FORMWorkspace.WorkspacePipeIndex = 1
+        OpenSpecWindow()
+        Assert.Empty(Dialogs.Messages)
+        Assert.Equal("0.50", Ratio)
+        Assert.InRange(K, 0.999!, 1.001!)
+    End Sub
+
     ' A flow area pipe, 4 inches2 and 8 inches wetted perimeter typed and OK'd (the boxes not left),
     ' reopened and OK'd again: no message, the hydraulic diameter box shows 4A/P = 2 in. (0.16667 ft)
     ' each time. Analysis, Run, J1 16 psia -> J2 14.7 psia, 1000 ft, air at 68 deg. F, isothermal
