@@ -109,6 +109,29 @@ Public Class WorkspaceScenarioTests
         Assert.Empty(Dialogs.Messages)
     End Sub
 
+    ' Children A and then B made by Create Child (A is the last scenario), B moved up above A:
+    ' View, Last Scenario still goes back to A.
+    <Fact>
+    Public Sub LastScenarioStaysAfterAMove()
+        Dim Manager As ScenarioMgrControl = ModelWithAChild("A", 1)
+        Dim Tree As TreeView = Manager.TVW_Scenarios
+        Tree.SelectedNode = Tree.Nodes(0)
+        Dialogs.Answer(Of NameForm)(Sub(f)
+                                         f.TXT_Name.Text = "B"
+                                         f.BTN_OK.PerformClick()
+                                     End Sub)
+        KeepTheModelsFluid()
+        Click(Manager, Manager.tsb_CreateChild)
+        Assert.EndsWith("/B", ScenarioMgr.CurrentPathName)
+
+        Tree.SelectedNode = Tree.Nodes(0).Nodes(1)
+        Click(Manager, Manager.TSB_MoveScenario_Up)
+        Assert.Equal({"B", "A"}, Tree.Nodes(0).Nodes.Cast(Of TreeNode).Select(Function(n) n.Text))
+        KeepTheModelsFluid()
+        FORMMDI.MNU_ViewLastScenario()
+        Assert.EndsWith("/A", ScenarioMgr.CurrentPathName)
+    End Sub
+
     ' File, New shows the new model's base scenario, and a model reopened from the File menu shows
     ' its scenarios, so that a child can be made of them.
     <Fact>
