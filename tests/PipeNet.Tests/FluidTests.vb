@@ -419,4 +419,39 @@ Public Class FluidTests
         Next Pt
     End Sub
 
+    ' Thermal conductivity of steam above the critical temperature, by the IAPS 1985 formulation
+    ' of the IF97 supplementary release, by hand at 700 K and 200 kg/m3: Tbar = 700/647.26 =
+    ' 1.081482, rhobar = 200/317.7 = 0.629525; dilute gas 0.057825, background 0.076182; critical
+    ' part with dT = |Tbar - 1| + 0.00308976 = 0.084572, Q = 2 + 0.0822994/dT^0.6 = 2.362294 and,
+    ' Tbar being above 1, S = 1/dT = 11.824286: 0.042160. Sum 0.176167 W/m-K = 0.101856
+    ' Btu/hr-ft-R (x 0.578176).
+    <Fact>
+    Public Sub SteamConductivityAboveTheCriticalTemperatureIsTheIAPS85Value()
+        Dim Modes() As Integer = {0, 12}
+        Dim Res(1) As Double
+        Dim ErrNum As Integer = -1
+        ASMEMod97.CalcASME97Props(2, 700.0, "deg. K", 4, 200.0, "kg/m3", 1, Modes, Res, FLUID.allowphaseEnum.allowphaseVaporOnly, ErrNum)
+        Assert.Equal(0, ErrNum)
+        Assert.InRange(Res(1), 0.101856 * 0.9999, 0.101856 * 1.0001)
+    End Sub
+
+    ' The bulk modulus K = rho (dP/drho) at constant temperature in region 3 (700 K, 200 kg/m3), by
+    ' the pressures the same tables give at 199.5 and 200.5 kg/m3.
+    <Fact>
+    Public Sub SteamBulkModulusInRegion3IsRhoTimesDPByDRho()
+        Dim ErrNum As Integer = -1
+        Dim P(2) As Double
+        Dim Rho() As Double = {199.5, 200.5, 200.0}
+        Dim Res(1) As Double
+        For k As Integer = 0 To 1
+            ASMEMod97.CalcASME97Props(2, 700.0, "deg. K", 4, Rho(k), "kg/m3", 1, {0, 1}, Res, FLUID.allowphaseEnum.allowphaseVaporOnly, ErrNum)
+            Assert.Equal(0, ErrNum)
+            P(k) = Res(1)
+        Next k
+        ASMEMod97.CalcASME97Props(2, 700.0, "deg. K", 4, 200.0, "kg/m3", 1, {0, 18}, Res, FLUID.allowphaseEnum.allowphaseVaporOnly, ErrNum)
+        Assert.Equal(0, ErrNum)
+        Dim Hand As Double = 200.0 * (P(1) - P(0)) / 1.0
+        Assert.InRange(Res(1), Hand * 0.999, Hand * 1.001)
+    End Sub
+
 End Class
