@@ -111,6 +111,30 @@ Public Class PipeFormsTests
         Assert.Contains("2.5", PipeObj(1).PipeLossString)
     End Sub
 
+    ' A note typed in the pipe window with a trailing space, OK, then File, Save As, New and Open:
+    ' the pipe comes back with its note, trimmed, and its length (the note's length was written
+    ' untrimmed, so the read took the comma after the note too and every later field shifted).
+    <Fact>
+    Public Sub PipeNoteWithATrailingSpaceSurvivesSaveAndOpen()
+        BuildTwoPressureModel()
+        Dialogs.Answer(Of PipeForm)(
+            Sub(frm)
+                frm.TXT_Notes.Text = "Check weld "
+                frm.BTN_OK.PerformClick()
+            End Sub)
+        FORMWorkspace.WorkspacePipeIndex = 1
+        OpenSpecWindow()
+        Dim ModelFile As String = TempFile("Noted.aro")
+        Dialogs.AnswerFile(ModelFile)
+        FORMMDI.MNU_FileSaveAs()
+        FORMMDI.MNU_FileNew()
+        Dialogs.AnswerFile(ModelFile)
+        FORMMDI.MNU_FileOpenProject()
+        Assert.Equal("Check weld", PipeObj(1).Notes)
+        Assert.Equal(1000.0!, PipeObj(1).LengthTotal)
+        Assert.Equal(0.05!, PipeObj(1).ID)
+    End Sub
+
     ' A new pipe (units "None") opened from the workspace shows the preferred length unit, feet, so
     ' 640 typed is stored as 640 ft.
     <Fact>
