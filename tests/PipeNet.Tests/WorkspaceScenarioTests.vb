@@ -458,6 +458,20 @@ Public Class WorkspaceScenarioTests
         Assert.Equal({3, -4}, JctPipes(4))
     End Sub
 
+    ' P1 bent through two corners, then its first corner (vertex 2) removed: P1 keeps its ends and
+    ' the second corner, three points (it kept all four, and then lost the second corner too).
+    <Fact>
+    Public Sub RemovedVertexLeavesThePipesOtherPoints()
+        BuildFourJunctionModel(100)
+        With PipeObj(1)
+            Dim Start As Drawing.PointF = .GoPipe.RealLink.GetPoint(0), Finish As Drawing.PointF = .GoPipe.RealLink.GetPoint(1)
+            Dim Corner2 As New Drawing.PointF(Start.X + 64, Start.Y + 32)
+            .GoPipe.RealLink.SetPoints({Start, New Drawing.PointF(Start.X + 32, Start.Y + 32), Corner2, Finish})
+            .RemoveVertex(2)
+            Assert.Equal({Start, Corner2, Finish}, Enumerable.Range(0, .GoPipe.RealLink.PointsCount).Select(Function(i) .GoPipe.RealLink.GetPoint(i)).ToArray())
+        End With
+    End Sub
+
     ' A junction clicked and then dragged by the mouse moves by the drag (64, 64 on the 32 grid)
     ' and its pipes' ends go with it.
     <Fact>
