@@ -116,7 +116,7 @@ Partial Friend Class CJctPump
 		
 		' If there is no VFD data set or its X units are unknown, special output flag 3 is
 		' returned in place of an efficiency.
-		If mvarVFDEfficiency Is Nothing Or UnitsExist(Me.VFDEfficiency.XUnits) = False Then
+		If mvarVFDEfficiency Is Nothing OrElse UnitsExist(Me.VFDEfficiency.XUnits) = False Then
 			CalcVFDEfficiency = GetSpecialOutputFlags(3, False)
 		Else
 			With Me.VFDEfficiency
@@ -278,7 +278,7 @@ Partial Friend Class CJctPump
 				End If
 				If LocalPipeIndex <> 0 Then
 
-					J2Density = PipeObj(LocalPipeIndex).OutputRhoStatic(2)
+					J2Density = PipeObj(LocalPipeIndex).OutputRhoStatic(1)
 				End If
 			End If
 
@@ -404,7 +404,7 @@ Partial Friend Class CJctPump
 							Case 1
 								sngCalcedH = .YValueSolverUnits(intCurrentYPtr, intXPtr) * Me.getDensity(0) / GetCurveRefDensity
 							Case 0
-								sngCalcedH = .YValueSolverUnits(intCurrentYPtr, intXPtr) * sngCalcedEff
+								sngCalcedH = .YValueSolverUnits(intCurrentYPtr, intXPtr)
 						End Select
 
 						sngCalcedH = sngCalcedH * NewSpeed ^ 2 * NewImpellerRatio ^ 2

@@ -46,10 +46,10 @@ Partial Friend Class CheckValveForm
         If CurJctObj.RawDataFileName <> FormJctObj.RawDataFileName And Not EmptyString(CurJctObj.RawDataFileName) Then
             COMPDATA.RawDataManager.RemoveRawDataReference(CurJctObj.RawDataFileName, CurJctObj.Number, COMPDATA.ScenarioMgr.CurrentNumber)
         End If
+        If (FormJctObj.ImageSize <> JctObj(Me.CurrentJctIndex).ImageSize) And JctObj(Me.CurrentJctIndex).Selected Then GraphicsChange = True
+
         CurJctObj.CopyMeFrom(FormJctObj, 2)
         CurJctObj = Nothing
-
-        If (FormJctObj.ImageSize <> JctObj(Me.CurrentJctIndex).ImageSize) And JctObj(Me.CurrentJctIndex).Selected Then GraphicsChange = True
 
         If Me.FormUsage = specwinUsageEnum.specwinUsageNormal Then DoFinalJctSpecXfer(Me.CurrentJctIndex)
 
@@ -149,8 +149,8 @@ Partial Friend Class CheckValveForm
                         ' TransientData(0) holds the closing transient and TransientData(1) the
                         ' opening one.
                         With FormJctObj.JCheckValve.TransientData(0)
-                            ResetMaxGridRowsOnDataLoad(GRD_TransientData_ClosingTransient, .NumDataPoints, 1)
                             .CopyMeFrom(CvvsTimeDialog.LocalCvVsTime)
+                            ResetMaxGridRowsOnDataLoad(GRD_TransientData_ClosingTransient, .NumDataPoints, 1)
                             LoadTransientGridHeaders()
                             For RowLo = 1 To .NumDataPoints
                                 GRD_TransientData_ClosingTransient.TextMatrix(RowLo, 1) = ToSTR(.XValue(RowLo))
@@ -166,8 +166,8 @@ Partial Friend Class CheckValveForm
                         End With
                     Else
                         With FormJctObj.JCheckValve.TransientData(1)
-                            ResetMaxGridRowsOnDataLoad(GRD_TransientData_OpeningTransient, .NumDataPoints, 1)
                             .CopyMeFrom(CvvsTimeDialog.LocalCvVsTime)
+                            ResetMaxGridRowsOnDataLoad(GRD_TransientData_OpeningTransient, .NumDataPoints, 1)
                             LoadTransientGridHeaders()
                             For RowLo = 1 To .NumDataPoints
                                 GRD_TransientData_OpeningTransient.TextMatrix(RowLo, 1) = ToSTR(.XValue(RowLo))
@@ -261,7 +261,7 @@ Partial Friend Class CheckValveForm
         With Me
             ' Every keystroke stores the axis value and enables the update button. The graph is
             ' redrawn only when that button is pressed.
-            .FormJctObj.SpecificJunctionType.MaxGraphX = CSingle(.TXT_MaxAxisValue.Text, False, False)
+            If IsNumeric(.TXT_MaxAxisValue.Text) Or Len(.TXT_MaxAxisValue.Text) = 0 Then .FormJctObj.SpecificJunctionType.MaxGraphX = CSingle(.TXT_MaxAxisValue.Text, False, False)
             .BTN_UpdateGraph.Enabled = True
         End With
     End Sub
@@ -409,6 +409,7 @@ Partial Friend Class CheckValveForm
                 Me.BTN_Cancel.Enabled = False
                 Me.JumpToPipeIndex = 0
                 Me.JumpToJctIndex = 0
+                .Dispose()
                 Exit Sub
             Else
                 If .JumpToJctIndex > 0 Then
@@ -444,6 +445,7 @@ Partial Friend Class CheckValveForm
                     Me.Close()
                 End If
             End If
+            .Dispose()
         End With
 
     End Sub

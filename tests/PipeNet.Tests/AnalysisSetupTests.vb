@@ -460,6 +460,22 @@ Public Class AnalysisSetupTests
         Assert.InRange(PipeResults(1).Mdot, 0.051672 * 0.999, 0.051672 * 1.001)
     End Sub
 
+    ' Goal seek in use with a negative relative finite difference step: its numerical controls
+    ' are undefined, not user defined.
+    <Fact>
+    Public Sub GoalSeekNumericalControlsWithANegativeStepAreUndefined()
+        BuildTwoPressureModel()
+        ' Goal seek is a licensed module: the test starts behind its check.
+        FORMMDI.gscAccess = gscAccessEnum.gscAccessUse
+        Dim Kept As Double = GSCData.DOTCtrlData(9).ParamVal
+        GSCData.DOTCtrlData(9).ParamVal = -0.001
+        Try
+            Assert.Equal(AnalysisSetup.Status.Undefined, New AnalysisSetup.GoalSeekData().Status(AnalysisSetup.Section.GSC_NumericalControls))
+        Finally
+            GSCData.DOTCtrlData(9).ParamVal = Kept
+        End Try
+    End Sub
+
     ' The two-pressure model's pipe carries the hand flow, 4.41E-4 lbm/sec, of air at about
     ' 0.0757 lbm/ft3 through 0.05 ft (0.0019635 ft2): 4.41E-4 / (0.0757 x 0.0019635) = 2.97 ft/s.
     ' A design alert of at most 1 ft/s velocity on the pipe is shown after a run, its inlet and
@@ -480,6 +496,29 @@ Public Class AnalysisSetupTests
         Assert.Equal({"Vel. In" & vbCrLf & "(feet/sec)", "Vel. Out" & vbCrLf & "(feet/sec)"}, Marked.Select(Function(c) Grid.TextMatrix(0, c)))
         Assert.InRange(CDbl(Grid.TextMatrix(1, Marked(0))), 2.9, 3.0)
         Assert.Empty(Dialogs.Messages)
+    End Sub
+
+    ' A model saved with three design alert sets, the second damaged in the file (its parameter
+    ' count left out), opens with the first and the third.
+    <Fact>
+    Public Sub ReopenedModelKeepsTheDesignAlertSetsAroundADamagedOne()
+        BuildTwoPressureModel()
+        For Each Name As String In {"A", "B", "C"}
+            DesignAlertMgr.CreateNewDASet(Name, COMPDATA.objtypesEnum.objtypePipe, CDesignAlertSet.actiontypeEnum.actiontypeAny_OR)
+        Next
+        SystemData.ProjectFluid(1).FluidType = FluidTypeEnum.FluidTypeArrowSingle
+        Dim ModelFile As String = TempFile("DesignAlerts.aro")
+        Dialogs.AnswerFile(ModelFile)
+        FORMMDI.MNU_FileSaveAs()
+        FORMMDI.MNU_FileNew()
+        Dim Latin1 As System.Text.Encoding = System.Text.Encoding.GetEncoding(28591)
+        Dim Saved As String = IO.File.ReadAllText(ModelFile, Latin1)
+        Dim Damaged As String = System.Text.RegularExpressions.Regex.Replace(Saved, "(Densign Alert Set 2 =[^\r\n]*,)0(\r?\n)", "$1$2")
+        Assert.NotEqual(Saved, Damaged)
+        IO.File.WriteAllText(ModelFile, Damaged, Latin1)
+        WorkspaceScenarioTests.KeepTheModelsFluid()
+        FORMMDI.MNU_FilePrevious(1)
+        Assert.Equal({"A", "C"}, Enumerable.Range(1, DesignAlertMgr.NumDesignAlertSets).Select(Function(i) DesignAlertMgr.DesignAlertSet(i).DASetName))
     End Sub
 
     ' A branch J3 between the two-pressure model's junctions, joined by two laminar pipes like

@@ -42,6 +42,25 @@ Public Class JunctionFormsTests
         Assert.Equal(15.5!, JctObj(J).JPresKnown.Pressure)
     End Sub
 
+    ' Junction 1 renumbered 7 in its window: a valve's event at junction 1 goes with it.
+    <Fact>
+    Public Sub RenumberedJunctionKeepsTheEventsAtIt()
+        BuildTwoPressureModel()
+        Dim V As Integer = AddJunctionBetween(JunctionTypeEnum.VALVE)
+        Dim Valve As CJctValve = JctObj(V).JValve
+        Valve.AbsoluteTime = TransientTypeEnum.TransientTypeSingleEvent
+        Valve.EventParameter(0) = eventEnum.eventJctDiffPress
+        Valve.EventFirstObject(0) = 1
+        Dim J As Integer = JctIndexFromTag(1)
+        Dialogs.Answer(Of PressureJctForm)(Sub(f)
+                                               f.TXT_JctNumber.Text = "7"
+                                               f.BTN_OK.PerformClick()
+                                           End Sub)
+        OpenJunctionWindow(J)
+        Assert.Equal(7, JctObj(J).Number)
+        Assert.Equal(7, Valve.EventFirstObject(0))
+    End Sub
+
     <Fact>
     Public Sub BranchWindowOkStoresTheElevationAndCancelLeavesIt()
         BuildTwoPressureModel()
@@ -729,6 +748,17 @@ Public Class JunctionFormsTests
         Assert.True(SolverConverged, SolverMessage)
         Assert.Equal(0.05, PipeObj(1).IDFeet(diaChangeEnum.diaSolver), 4)
         Assert.InRange(PipeResults(1).Vel1, 2.93, 2.99)
+    End Sub
+
+    ' The pipe constraint types for a minimum pressure drop, stagnation and static, are minimum
+    ' limits, as the sizing's design requirements show them.
+    <Fact>
+    Public Sub PipePressureDropMinimumsAreMinimumLimits()
+        For Each TypeID As Integer In {CConstraintManager.pipeconstEnums.CNPIPE_MIN_DPO, CConstraintManager.pipeconstEnums.CNPIPE_MIN_DP}
+            Dim TypeIndex As Integer = PipeConstraints.GetConstrintIndexFromID(TypeID)
+            Assert.InRange(TypeIndex, 1, PipeConstraints.NumConstraintTypes)
+            Assert.Equal("Minimum", GetConstraintMaxMinText(PipeConstraints.ConstraintMinMax(TypeIndex)))
+        Next
     End Sub
 
     ' A compressor's Constraints window opens on its Constraint Sets page; a set "Rise" of a

@@ -111,6 +111,30 @@ Public Class PipeFormsTests
         Assert.Contains("2.5", PipeObj(1).PipeLossString)
     End Sub
 
+    ' A note typed in the pipe window with a trailing space, OK, then File, Save As, New and Open:
+    ' the pipe comes back with its note, trimmed, and its length (the note's length was written
+    ' untrimmed, so the read took the comma after the note too and every later field shifted).
+    <Fact>
+    Public Sub PipeNoteWithATrailingSpaceSurvivesSaveAndOpen()
+        BuildTwoPressureModel()
+        Dialogs.Answer(Of PipeForm)(
+            Sub(frm)
+                frm.TXT_Notes.Text = "Check weld "
+                frm.BTN_OK.PerformClick()
+            End Sub)
+        FORMWorkspace.WorkspacePipeIndex = 1
+        OpenSpecWindow()
+        Dim ModelFile As String = TempFile("Noted.aro")
+        Dialogs.AnswerFile(ModelFile)
+        FORMMDI.MNU_FileSaveAs()
+        FORMMDI.MNU_FileNew()
+        Dialogs.AnswerFile(ModelFile)
+        FORMMDI.MNU_FileOpenProject()
+        Assert.Equal("Check weld", PipeObj(1).Notes)
+        Assert.Equal(1000.0!, PipeObj(1).LengthTotal)
+        Assert.Equal(0.05!, PipeObj(1).ID)
+    End Sub
+
     ' A new pipe (units "None") opened from the workspace shows the preferred length unit, feet, so
     ' 640 typed is stored as 640 ft.
     <Fact>
@@ -342,6 +366,37 @@ Public Class PipeFormsTests
         For Each Pair As Single() In {New Single() {Shown(0), 0.2973}, New Single() {Shown(1), 0.5625}, New Single() {Shown(2), 0.8598}}
             Assert.InRange(Pair(0), Pair(1) - 0.0006!, Pair(1) + 0.0006!)
         Next
+    End Sub
+
+    ' Area ratio 0.50 picked for an abrupt Contraction to Smaller Area, then Expansion to Pipe Area
+    ' chosen: the ratio stays 0.50 (it is in both lists) and K on the pipe's velocity is Borda-Carnot's
+    ' (A_pipe/A_small - 1)^2 = (1/0.5 - 1)^2 = 1.0, not that of the list's last ratio 0.95 (0.0028).
+    <Fact>
+    Public Sub AreaRatioIsKeptWhenTheAreaChangeTypeIsSwitched()
+        BuildTwoPressureModel()
+        Dim Ratio As String = ""
+        Dim K As Single = -1
+        Dialogs.Answer(Of PipeForm)(
+            Sub(frm)
+                ShowTabOf(frm.BTN_Losses, frm.TAB_Specs)
+                frm.BTN_Losses.PerformClick()
+                frm.BTN_OK.PerformClick()
+            End Sub)
+        Dialogs.Answer(Of AddLossPipeForm)(
+            Sub(frm)
+                ShowTabOf(frm.BTN_AddLoss, frm.TAB_Losses)
+                frm.OPT_AreaChangeType_Cont_to_SmallArea.Checked = True
+                frm.CMB_AreaChangeAreaRatio.SelectedIndex = frm.CMB_AreaChangeAreaRatio.FindStringExact("0.50")
+                frm.OPT_AreaChangeType_Exp_to_PipeArea.Checked = True
+                Ratio = frm.CMB_AreaChangeAreaRatio.Text
+                K = CSng(frm.LBL_LossK_AreaChanges.Text)
+                frm.BTN_Cancel.PerformClick()
+            End Sub)
+        FORMWorkspace.WorkspacePipeIndex = 1
+        OpenSpecWindow()
+        Assert.Empty(Dialogs.Messages)
+        Assert.Equal("0.50", Ratio)
+        Assert.InRange(K, 0.999!, 1.001!)
     End Sub
 
     ' A flow area pipe, 4 inches2 and 8 inches wetted perimeter typed and OK'd (the boxes not left),

@@ -109,6 +109,29 @@ Public Class WorkspaceScenarioTests
         Assert.Empty(Dialogs.Messages)
     End Sub
 
+    ' Children A and then B made by Create Child (A is the last scenario), B moved up above A:
+    ' View, Last Scenario still goes back to A.
+    <Fact>
+    Public Sub LastScenarioStaysAfterAMove()
+        Dim Manager As ScenarioMgrControl = ModelWithAChild("A", 1)
+        Dim Tree As TreeView = Manager.TVW_Scenarios
+        Tree.SelectedNode = Tree.Nodes(0)
+        Dialogs.Answer(Of NameForm)(Sub(f)
+                                         f.TXT_Name.Text = "B"
+                                         f.BTN_OK.PerformClick()
+                                     End Sub)
+        KeepTheModelsFluid()
+        Click(Manager, Manager.tsb_CreateChild)
+        Assert.EndsWith("/B", ScenarioMgr.CurrentPathName)
+
+        Tree.SelectedNode = Tree.Nodes(0).Nodes(1)
+        Click(Manager, Manager.TSB_MoveScenario_Up)
+        Assert.Equal({"B", "A"}, Tree.Nodes(0).Nodes.Cast(Of TreeNode).Select(Function(n) n.Text))
+        KeepTheModelsFluid()
+        FORMMDI.MNU_ViewLastScenario()
+        Assert.EndsWith("/A", ScenarioMgr.CurrentPathName)
+    End Sub
+
     ' File, New shows the new model's base scenario, and a model reopened from the File menu shows
     ' its scenarios, so that a child can be made of them.
     <Fact>
@@ -433,6 +456,20 @@ Public Class WorkspaceScenarioTests
         ' J1 and J4 held one pipe each; now each holds the new one too, once.
         Assert.Equal({-1, 4}, JctPipes(1))
         Assert.Equal({3, -4}, JctPipes(4))
+    End Sub
+
+    ' P1 bent through two corners, then its first corner (vertex 2) removed: P1 keeps its ends and
+    ' the second corner, three points (it kept all four, and then lost the second corner too).
+    <Fact>
+    Public Sub RemovedVertexLeavesThePipesOtherPoints()
+        BuildFourJunctionModel(100)
+        With PipeObj(1)
+            Dim Start As Drawing.PointF = .GoPipe.RealLink.GetPoint(0), Finish As Drawing.PointF = .GoPipe.RealLink.GetPoint(1)
+            Dim Corner2 As New Drawing.PointF(Start.X + 64, Start.Y + 32)
+            .GoPipe.RealLink.SetPoints({Start, New Drawing.PointF(Start.X + 32, Start.Y + 32), Corner2, Finish})
+            .RemoveVertex(2)
+            Assert.Equal({Start, Corner2, Finish}, Enumerable.Range(0, .GoPipe.RealLink.PointsCount).Select(Function(i) .GoPipe.RealLink.GetPoint(i)).ToArray())
+        End With
     End Sub
 
     ' A junction clicked and then dragged by the mouse moves by the drag (64, 64 on the 32 grid)
