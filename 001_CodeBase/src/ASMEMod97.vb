@@ -996,7 +996,7 @@ Partial Module ASMEMod97
             DeltaVal = Dval / DStar3
             GetBulkModulus = Dval * Rgas * TVal / 1000.0 * _
                 (2.0 * DeltaVal * GetPhiDelta(3, TauVal, DeltaVal) + _
-                 DeltaVal * DeltaVal * GetBulkPhiDeltaDelta(TauVal, DeltaVal))
+                 DeltaVal * DeltaVal * GetPhiDeltaDelta(3, TauVal, DeltaVal))
             Exit Function
         End If
 
@@ -1047,18 +1047,6 @@ Partial Module ASMEMod97
             GetBulkModulus = 0.0
         End If
 
-    End Function
-    Private Function GetBulkPhiDeltaDelta(ByRef TauVal As Double, ByRef DeltaVal As Double) As Double
-        '   Second derivative of the Region 3 phi with respect to DeltaVal
-        Dim Index As Integer
-        Dim SumExpression1 As Double
-
-        SumExpression1 = -SmallN(1) / (DeltaVal * DeltaVal)
-        For Index = 2 To NumInterpValues
-            SumExpression1 = SumExpression1 + SmallN(Index) * CapI(Index) * (CapI(Index) - 1) * _
-                DeltaVal ^ (CapI(Index) - 2) * TauVal ^ CapJ(Index)
-        Next
-        GetBulkPhiDeltaDelta = SumExpression1
     End Function
     ''' <summary>
     ''' The result is the dimensionless PiVal*GammaPi. Callers multiply it by Rgas*TVal/PVal/1000 to
