@@ -167,9 +167,7 @@ Partial Friend Class PressureJctForm
     'Description:  Ensures that the Design Alerts Tab header shows an image next to it
     '              if any Design Alerts are selected.
     Private Sub CheckDesignAlertsOnTab(Optional ByVal ChangingItem As System.Windows.Forms.ItemCheckEventArgs = Nothing)
-        Dim NumChecked As Integer = LST_DesignAlerts.CheckedItems.Count
-        ' From ItemCheck the list still holds the item's old state, so its new state is counted instead.
-        If ChangingItem IsNot Nothing Then NumChecked += If(ChangingItem.NewValue = System.Windows.Forms.CheckState.Unchecked, 0, 1) - If(ChangingItem.CurrentValue = System.Windows.Forms.CheckState.Unchecked, 0, 1)
+        Dim NumChecked As Integer = CheckedCountAfter(LST_DesignAlerts, ChangingItem)
 
         With TAB_DesignAlerts
             .Text = Trim(TAB_DesignAlerts.Text)

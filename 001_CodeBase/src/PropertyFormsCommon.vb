@@ -90,6 +90,15 @@ Module PropertyFormsCommon
     End Sub
 
     ''' <summary>
+    ''' The number of checked items of a property window's list once the ItemCheck under way, if
+    ''' any, is done: from ItemCheck the list still holds the item's old state.
+    ''' </summary>
+    Public Function CheckedCountAfter(ByVal List As System.Windows.Forms.CheckedListBox, ByVal ChangingItem As System.Windows.Forms.ItemCheckEventArgs) As Integer
+        CheckedCountAfter = List.CheckedItems.Count
+        If ChangingItem IsNot Nothing Then CheckedCountAfter += If(ChangingItem.NewValue = System.Windows.Forms.CheckState.Unchecked, 0, 1) - If(ChangingItem.CurrentValue = System.Windows.Forms.CheckState.Unchecked, 0, 1)
+    End Function
+
+    ''' <summary>
     ''' True when the grid holds data: a row from FirstRow on with text in the columns FirstCol to
     ''' LastCol (-1: to the last column), in every one of them when AllColumns, else in any.
     ''' </summary>

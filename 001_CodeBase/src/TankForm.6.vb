@@ -241,9 +241,7 @@ Partial Friend Class TankForm
 	End Sub
 	
 	Private Sub CheckDesignAlertsOnTab(Optional ByVal ChangingItem As System.Windows.Forms.ItemCheckEventArgs = Nothing)
-		Dim NumChecked As Integer = LST_DesignAlerts.CheckedItems.Count
-		' From ItemCheck the list still holds the item's old state, so its new state is counted instead.
-		If ChangingItem IsNot Nothing Then NumChecked += If(ChangingItem.NewValue = System.Windows.Forms.CheckState.Unchecked, 0, 1) - If(ChangingItem.CurrentValue = System.Windows.Forms.CheckState.Unchecked, 0, 1)
+		Dim NumChecked As Integer = CheckedCountAfter(LST_DesignAlerts, ChangingItem)
 		With TAB_DesignAlerts
 			.Text = Trim(TAB_DesignAlerts.Text)
 			' Image 3 marks the tab when any design alert is checked.
