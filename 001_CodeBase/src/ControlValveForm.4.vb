@@ -316,8 +316,12 @@ Partial Friend Class ControlValveForm
                 Next ListItem
             End If
 
-			' The CV list name is always reset to "None" here, whatever LST_CVList shows.
-			.CVListName = "None"
+			' The CV list name is taken from LST_CVList, or "None" when no list is selected.
+			If LST_CVList.SelectedIndex >= 0 Then
+				.CVListName = LST_CVList.Text
+			Else
+				.CVListName = "None"
+			End If
             .LinkData = enumLinkDataFlag.LinkButDisplayColumns
 
             ' Only options 0, 1 and 2 are mapped. Any other result, such as -1, leaves
