@@ -71,6 +71,9 @@ Partial Friend Class ControlValveForm
                         TXT_LossSourceFixed.BackColor = oldBackColor
                         TXT_Xt.BackColor = oldBackColor
                     End If
+                ElseIf OPT_Loss_K.Checked Then
+                    TXT_LossSourceFixed.BackColor = oldBackColor
+                    TXT_Xt.BackColor = oldBackColor
                 End If
 
                 TXT_EventValue_FirstEvent.BackColor = oldBackColor
