@@ -408,7 +408,7 @@ Partial Friend Class CostApplyMgrForm
             OPT_ApplyTo_AllObjectsInGroup.Text = "All Objects in Group -- " & JunctionTypeText(PipeOrJctFlag) & "s"
         End If
 
-        If TempCat = catEnum.catNone Or TempCat = catEnum.catNone Then
+        If TempItemDescriptor = "None" Or TempCat = catEnum.catNone Then
             BTN_ChangeData_UseCurrent.Enabled = False
         Else
             BTN_ChangeData_UseCurrent.Enabled = True
