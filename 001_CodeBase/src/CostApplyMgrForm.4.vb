@@ -19,7 +19,9 @@ Partial Friend Class CostApplyMgrForm
             On Error Resume Next
         End If
         If RowOnFocus > 0 And ColOnFocus > 0 Then
-            GRD_CostApply_ValidateEdit(GRD_CostApply, New C1.Win.C1FlexGrid.ValidateEditEventArgs(RowOnFocus, ColOnFocus, CInt(Cancel)))
+            Dim VArgs As New C1.Win.C1FlexGrid.ValidateEditEventArgs(RowOnFocus, ColOnFocus, CInt(Cancel))
+            GRD_CostApply_ValidateEdit(GRD_CostApply, VArgs)
+            Cancel = VArgs.Cancel
             If Cancel Then Exit Sub
             GRD_CostApply_AfterEdit(GRD_CostApply, New C1.Win.C1FlexGrid.RowColEventArgs(RowOnFocus, ColOnFocus))
         End If
@@ -286,7 +288,7 @@ Partial Friend Class CostApplyMgrForm
                     ObjIndex = -1
             End Select
         End With
-        If ObjIndex > 0 Then Exit Sub
+        If ObjIndex = 0 Then Exit Sub
 
         ' Rows whose ID gives object index 0 stop here, before the user is asked anything.
         If BadRow = 0 Then Exit Sub
