@@ -357,6 +357,7 @@ Partial Friend Class CostDatabaseForm
         'Don't display any alerts
         ExcelApp.DisplayAlerts = False
 
+        Try
         'Open spreadsheet
         ExcelWkbk = ExcelApp.Workbooks.Open(FilePath, ReadOnly:=True)
         ExcelWkst = CType(ExcelWkbk.Worksheets(1), Excel.Worksheet)
@@ -577,7 +578,7 @@ Partial Friend Class CostDatabaseForm
 
                 'Create missing cost items if data is available in the database
                 'First get mat'l cost
-                If HasMaterialCost = False Then
+                If HasMaterialCost = False AndAlso MaterialCostCol > 0 Then
                     'Make sure cell contains data
                     TempMaterialCostCell = CType(ExcelWkst.Cells(m, MaterialCostCol), Excel.Range)
                     If TempMaterialCostCell.Value IsNot Nothing AndAlso Single.TryParse(TempMaterialCostCell.Value.ToString(), TempMaterialCostValue) = True Then
@@ -595,7 +596,7 @@ Partial Friend Class CostDatabaseForm
                 End If
 
                 'Now check for installation cost...
-                If HasInstallCost = False Then
+                If HasInstallCost = False AndAlso k > 0 Then
                     'Make sure cell contains data
                     TempInstallCostCell = CType(ExcelWkst.Cells(m, k), Excel.Range)
                     If TempInstallCostCell.Value IsNot Nothing AndAlso Single.TryParse(TempInstallCostCell.Value.ToString(), TempInstallCostValue) = True Then
@@ -613,7 +614,7 @@ Partial Friend Class CostDatabaseForm
                 End If
 
                 '...then maintenance cost
-                If HasMaintCost = False Then
+                If HasMaintCost = False AndAlso l > 0 Then
                     'Make sure cell contains data
                     TempMaintCostCell = CType(ExcelWkst.Cells(m, l), Excel.Range)
                     If TempMaintCostCell.Value IsNot Nothing AndAlso Single.TryParse(TempMaintCostCell.Value.ToString(), TempMaintCostValue) = True Then
@@ -633,6 +634,7 @@ Partial Friend Class CostDatabaseForm
                 'Cost group does not exist...check for new cost data in spreadsheet
 
                 'Get mat'l cost
+                If MaterialCostCol > 0 Then
                 TempExcelCell = CType(ExcelWkst.Cells(m, MaterialCostCol), Excel.Range)
                 If TempExcelCell.Value IsNot Nothing AndAlso Single.TryParse(TempExcelCell.Value.ToString(), TempExcelValue) = True Then
 
@@ -647,7 +649,9 @@ Partial Friend Class CostDatabaseForm
                                            MaterialName, MaterialSize, MaterialType, MonetaryUnit, LengthUnit, TableUnit, ImportTableUsage, TempExcelValue, TempID, ConvUnits)
 
                 End If
+                End If
                 'Get install cost
+                If k > 0 Then
                 TempExcelCell = CType(ExcelWkst.Cells(m, k), Excel.Range)
                 If TempExcelCell.Value IsNot Nothing AndAlso Single.TryParse(TempExcelCell.Value.ToString(), TempExcelValue) = True Then
 
@@ -662,7 +666,9 @@ Partial Friend Class CostDatabaseForm
                                            MaterialName, MaterialSize, MaterialType, MonetaryUnit, LengthUnit, TableUnit, ImportTableUsage, TempExcelValue, TempID, ConvUnits)
 
                 End If
+                End If
                 'Get maint cost
+                If l > 0 Then
                 TempExcelCell = CType(ExcelWkst.Cells(m, l), Excel.Range)
                 If TempExcelCell.Value IsNot Nothing AndAlso Single.TryParse(TempExcelCell.Value.ToString(), TempExcelValue) = True Then
 
@@ -677,6 +683,7 @@ Partial Friend Class CostDatabaseForm
                                            MaterialName, MaterialSize, MaterialType, MonetaryUnit, LengthUnit, TableUnit, ImportTableUsage, TempExcelValue, TempID, ConvUnits)
 
                 End If
+                End If
             End If
         Loop
 
@@ -686,6 +693,11 @@ Partial Friend Class CostDatabaseForm
         'Close spreadsheet
         ExcelWkbk.Close()
         ExcelApp.Quit()
+        Catch
+            If ExcelWkbk IsNot Nothing Then ExcelWkbk.Close()
+            ExcelApp.Quit()
+            Throw
+        End Try
 
         'Display successful message
         MsgBox("Cost data import has completed.", MsgBoxStyle.Information, GlobalMod.AFTAppName)
