@@ -375,7 +375,7 @@ Partial Friend Class CostDatabaseForm
                                     JctConfigNode = AddNodeToTreeView(TVW_Summary, _
                                         JunctionNodeNameKey, _
                                         JctPumpConfigNameKey, _
-                                        ParentNodeText, _
+                                        JunctionConfig, _
                                         21, _
                                         Nothing)
                                 End If
