@@ -216,7 +216,7 @@ Partial Friend Class CostDatabaseForm
                                     If .TextMatrix(7, eventArgs.Col) = "NA" Then .TextMatrix(7, eventArgs.Col) = ""
                                     .TextMatrix(12, eventArgs.Col) = "NA"
                                     'Make sure CostPer value still valid
-                                    If Not IsValidObjCost(objtypesEnum.objtypeJct, CostperIndex, CostTypeIndex, 0) Then
+                                    If Not IsValidObjCost(objtypesEnum.objtypeAddLoss, CostperIndex, CostTypeIndex, 0) Then
                                         .TextMatrix(8, eventArgs.Col) = GetCostPerText(costperEnum.costperItem)
                                         .TextMatrix(9, eventArgs.Col) = "NA"
                                     End If
@@ -243,7 +243,7 @@ Partial Friend Class CostDatabaseForm
                                     If .TextMatrix(7, eventArgs.Col) = "NA" Then .TextMatrix(7, eventArgs.Col) = ""
                                     .TextMatrix(12, eventArgs.Col) = "NA"
                                     'Make sure CostPer value still valid
-                                    If Not IsValidObjCost(objtypesEnum.objtypeJct, CostperIndex, CostTypeIndex, 0) Then
+                                    If Not IsValidObjCost(objtypesEnum.objtypeAddLoss, CostperIndex, CostTypeIndex, 0) Then
                                         .TextMatrix(8, eventArgs.Col) = GetCostPerText(costperEnum.costperTime)
                                         .TextMatrix(9, eventArgs.Col) = ParameterData.PreferredUnits(35)
                                     End If
@@ -252,7 +252,7 @@ Partial Friend Class CostDatabaseForm
                                     If .TextMatrix(7, eventArgs.Col) = "NA" Then .TextMatrix(7, eventArgs.Col) = ""
                                     .TextMatrix(8, eventArgs.Col) = GetCostPerText(costperEnum.costperTime)
                                     'Make sure CostPer value still valid
-                                    If Not IsValidObjCost(objtypesEnum.objtypeJct, CostperIndex, CostTypeIndex, 0) Then
+                                    If Not IsValidObjCost(objtypesEnum.objtypeAddLoss, CostperIndex, CostTypeIndex, 0) Then
                                         .TextMatrix(9, eventArgs.Col) = ParameterData.PreferredUnits(35)
                                     End If
                                     If .TextMatrix(12, eventArgs.Col) = "NA" Then .TextMatrix(12, eventArgs.Col) = "(None)"
