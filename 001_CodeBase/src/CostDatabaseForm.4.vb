@@ -355,11 +355,12 @@ Partial Friend Class CostDatabaseForm
 			' Cancel leaves without adding a table.
 			ScaleTableForm = New ScaleTableForm
 			ScaleTableForm.ShowDialog(Me)
-			If ScaleTableForm.DialogResult <> System.Windows.Forms.DialogResult.OK Then GoTo ExitSub
+			If ScaleTableForm.DialogResult <> System.Windows.Forms.DialogResult.OK Then ScaleTableForm.Dispose() : GoTo ExitSub
 			
 			TableName = Trim(ScaleTableForm.TXT_Name.Text)
 			TableType = CType(GetOption(ScaleTableForm.FRM_TableType, -1), GlobalMod.scaletableEnum)
 			TableFormat = CType(GetOption(ScaleTableForm.FRM_TableFormat, -1), optimization.tableUsageEnum)
+			ScaleTableForm.Dispose()
 			
 			'Verify name
 			If Len(TableName) > 0 Then TableNum = CostDB.GetScaleTableIndex("", TableName)
