@@ -180,11 +180,13 @@ Partial Friend Class CostDatabaseForm
                 ' Exiting here skips the assignment below, so the caller's FileName keeps its
                 ' previous value on cancel.
                 ErrFlag = 1
+                aCostDBForm.Dispose()
                 Exit Sub
             End If
 
             FileName = .SelectedDBFilename
         End With
+        aCostDBForm.Dispose()
 
     End Sub
 
