@@ -549,7 +549,7 @@ Partial Friend Class CostDatabaseForm
 
             If MsgBoxAnswer = MsgBoxResult.Yes Then
                 'remove the cost item from the combined lists and data
-                For Col = StartCol To EndCol
+                For Col = EndCol To StartCol Step -1
                     TypeMat = CStr(Grid1.Item(3, Col))
                     TypeSize = CStr(Grid1.Item(4, Col))
                     TypeRenamed = CStr(Grid1.Item(5, Col))
