@@ -300,6 +300,7 @@ Partial Friend Class CostDatabaseForm
                 ' abandoned. The grids and trees have already been cleared by then.
                 If Response > 0 Or EmptyString(EngineeringDBFilename) Then
                     System.Windows.Forms.Cursor.Current = Cursors.Default
+                    FileClose(FileNum)
                     Exit Sub
                 Else
                     LBL_EngineeringFilename.Text = TrimFileName(EngineeringDBFilename, 100)
@@ -437,6 +438,7 @@ Partial Friend Class CostDatabaseForm
         If EmptyString(Source) Then Exit Sub
         ' An empty choice exits before any data is cleared.
         CostDBFilename = Source
+        CostDBSaved = True
 
         System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
         'clear data
@@ -504,6 +506,7 @@ Partial Friend Class CostDatabaseForm
             MsgBox(Msg, MsgBoxStyle.Exclamation, AFTAppName)
             System.Windows.Forms.Cursor.Current = Cursors.Default
             LBL_NoDBMessage.Visible = True
+            FileClose(FileNum)
             Exit Sub
         Else
             LBL_NoDBMessage.Visible = False
@@ -588,6 +591,7 @@ Partial Friend Class CostDatabaseForm
                 ' been cleared.
                 If Response > 0 Or EmptyString(EngineeringDBFilename) Then
                     System.Windows.Forms.Cursor.Current = Cursors.Default
+                    FileClose(FileNum)
                     Exit Sub
                 Else
                     LBL_EngineeringFilename.Text = TrimFileName(EngineeringDBFilename, 100)
