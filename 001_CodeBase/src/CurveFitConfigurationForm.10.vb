@@ -142,16 +142,18 @@ Partial Friend Class CurveFitConfigurationForm
                                     ' to be the one just drawn. It depends on the Y column
                                     ' position: 1 blue, 2 red, 3 green, others black.
                                     k = GRA_Curve.ChartGroups.Group1.ChartData.SeriesList.Count
-                                    Select Case ii
-                                        Case 1
-                                            GRA_Curve.ChartGroups.Group1.ChartData(k - 1).LineStyle.Color = System.Drawing.Color.Blue
-                                        Case 2
-                                            GRA_Curve.ChartGroups.Group1.ChartData(k - 1).LineStyle.Color = System.Drawing.Color.Red
-                                        Case 3
-                                            GRA_Curve.ChartGroups.Group1.ChartData(k - 1).LineStyle.Color = System.Drawing.Color.Green
-                                        Case Else
-                                            GRA_Curve.ChartGroups.Group1.ChartData(k - 1).LineStyle.Color = System.Drawing.Color.Black
-                                    End Select
+                                    If k > 0 Then
+                                        Select Case ii
+                                            Case 1
+                                                GRA_Curve.ChartGroups.Group1.ChartData(k - 1).LineStyle.Color = System.Drawing.Color.Blue
+                                            Case 2
+                                                GRA_Curve.ChartGroups.Group1.ChartData(k - 1).LineStyle.Color = System.Drawing.Color.Red
+                                            Case 3
+                                                GRA_Curve.ChartGroups.Group1.ChartData(k - 1).LineStyle.Color = System.Drawing.Color.Green
+                                            Case Else
+                                                GRA_Curve.ChartGroups.Group1.ChartData(k - 1).LineStyle.Color = System.Drawing.Color.Black
+                                        End Select
+                                    End If
                                 Else
                                     Select Case .CurveFitType
                                         Case curvefittypeEnums.curvefittypePolynomialFluid, curvefittypeEnums.curvefittypePolynomial
