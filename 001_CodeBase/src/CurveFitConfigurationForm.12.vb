@@ -74,6 +74,7 @@ Partial Friend Class CurveFitConfigurationForm
                                             End If
                                             If IsFirstXYPair Then
                                                 matchconfig = RawDataObj.AddXYData(newxvalue, newyvalue, 1, -2, False)
+                                                IsFirstXYPair = False
                                             Else
                                                 tNY = RawDataObj.AddXYData(newxvalue, newyvalue, tempColumn - 1, matchconfig, False)
                                             End If
