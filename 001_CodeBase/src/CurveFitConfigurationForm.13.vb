@@ -46,7 +46,7 @@ Partial Friend Class CurveFitConfigurationForm
                     BTN_PerformCurveFit_Click(BTN_PerformCurveFit, New System.EventArgs())
                     ' The status is still editing only if the fit did not complete, so nothing is
                     ' accepted and the dialog stays open.
-                    If PumpConfigDataStatus = ConfigStatus.statusEditing Then Exit Sub
+                    If PumpConfigDataStatus = ConfigStatus.statusEditing Then mvarDontShowGraph = False : Exit Sub
                     BTN_Accept_Click(BTN_Accept, New System.EventArgs())
                     mvarDontShowGraph = False
                 ElseIf iAns = MsgBoxResult.No Then
@@ -74,7 +74,7 @@ Partial Friend Class CurveFitConfigurationForm
                     If iAns = MsgBoxResult.Yes Then
                         mvarDontShowGraph = True
                         BTN_PerformCurveFit_Click(BTN_PerformCurveFit, New System.EventArgs())
-                        If PumpConfigDataStatus = ConfigStatus.statusEditing Then Exit Sub
+                        If PumpConfigDataStatus = ConfigStatus.statusEditing Then mvarDontShowGraph = False : Exit Sub
                         BTN_Accept_Click(BTN_Accept, New System.EventArgs())
                         mvarDontShowGraph = False
                     ElseIf iAns = MsgBoxResult.No Then
