@@ -270,8 +270,10 @@ Partial Friend Class CurveFitConfigurationForm
             End If
 
             ' This cell takes the same units as the head/pressure column.
-            ColUnits(yIndex) = ColUnits(NPSHIndex)
-            GRD_Data.set_Cell(CellPropertySettings.flexcpText, 2, yIndex, ColUnits(yIndex))
+            If yIndex > 0 AndAlso yIndex <= NumDataCols Then
+                ColUnits(yIndex) = ColUnits(NPSHIndex)
+                GRD_Data.set_Cell(CellPropertySettings.flexcpText, 2, yIndex, ColUnits(yIndex))
+            End If
 
 
             PowerType = .PowerType
