@@ -313,7 +313,7 @@ Partial Friend Class CurveFitConfigurationForm
                     Case refdensityEnum.UserSpecified
                         OPT_UserSpecified.Checked = True
                         TXT_UserRefDensity.Text = CStr(.RefDensityUserValue)
-                        CMB_UserRefDensityUnits.AFTListSetSelectedItem(.RefDensityUserUnits)
+                        CMB_UserRefDensityUnits.AFTListSetSelectedItem(CStr(.RefDensityUserUnits))
 
                     Case Else
                         Debug.Assert(False)

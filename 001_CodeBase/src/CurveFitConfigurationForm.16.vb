@@ -221,6 +221,9 @@ Partial Class CurveFitConfigurationForm
             Next Row
         End With
 
+        ' set the default density unit list
+        Load_Density_Units(CMB_UserRefDensityUnits)
+
         ' set the unsteady variables
         With SourceForm.cFormJctObj.SpecificJunctionType
             Select Case .RefDensityType
@@ -232,7 +235,7 @@ Partial Class CurveFitConfigurationForm
                     OPT_UserSpecified.Checked = True
                     TXT_UserRefDensity.Text = .RefDensityUserValue
                     ' Oct 06
-                    CMB_UserRefDensityUnits.AFTListSetSelectedItem(.RefDensityUserUnits)
+                    CMB_UserRefDensityUnits.AFTListSetSelectedItem(CStr(.RefDensityUserUnits))
             End Select
             Col = 2
             ColCurveFitConstants(Col).CurveFitType = .CurveFitType
@@ -276,10 +279,8 @@ Partial Class CurveFitConfigurationForm
         End If
         LoadFlag = False
 
-        ' set the default density unit list
         Windows.Forms.Cursor.Current = Cursors.WaitCursor
         UpdateEqn()
-        Load_Density_Units(CMB_UserRefDensityUnits)
 
 
         SetRefDensityFrame()
