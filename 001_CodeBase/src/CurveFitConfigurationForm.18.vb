@@ -310,6 +310,7 @@ Partial Friend Class CurveFitConfigurationForm
 
         PumpConfigDataStatus = ConfigStatus.statusNONE
         Me.Text = "Pipe Physical Properties"
+        If SourceMaterialObj Is Nothing Then SourceMaterialObj = New CPipeMaterial
         ' A material with nonzero geometry cannot use density conversion.
         If (SourceMaterialObj.Geometry <> 0) Then
             BTN_DensityConversion.Enabled = False
