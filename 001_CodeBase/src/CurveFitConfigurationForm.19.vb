@@ -56,7 +56,7 @@ Partial Friend Class CurveFitConfigurationForm
                         End If
                     End If
                 Case colDataTypeEnum.colDataTypeNPSH
-                    s = JUNCTION.PressureParameterText(PressureType, 0, 1, True)
+                    s = JUNCTION.PressureParameterText(PressureType, 0, 0, True)
                 Case colDataTypeEnum.colDataTypeEffPower
                     s = JUNCTION.EfficiencyParameterText(PowerType, 0)
                 Case colDataTypeEnum.colDataTypeKVariable
