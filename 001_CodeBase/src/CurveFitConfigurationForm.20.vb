@@ -206,6 +206,8 @@ Partial Friend Class CurveFitConfigurationForm
 
 
             Case CFluid.independentVariableTypeEnum.independentVariablePhaseChange
+                FirstEnthalpyCol = 0
+                FirstDensityCol = 0
                 'Col# 1
                 j = j + 1
                 ColDataType(j) = colDataTypeEnum.colDataTypeSolidRatio
