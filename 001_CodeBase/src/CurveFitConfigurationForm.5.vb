@@ -69,7 +69,7 @@ Partial Friend Class CurveFitConfigurationForm
 					TargetJct.HeatRateCurveFitConstant(A) = ColCurveFitConstants(TargetRowIndex).ConstVal(A)
 				Next A
 			Case curvefittypeEnums.curvefittypeXYInterpolation
-				TargetJct.NumCurveFitConsts = 0
+				TargetJct.NumHeatRateCurveFitConsts = 0
 		End Select
 		
 		TargetJct.HeatRateMaxGraphX = mvarMaxGraphX
