@@ -127,7 +127,7 @@ Partial Friend Class CurveFitConfigurationForm
         ' This builds the expected column list that is shown to the user in the format dialog.
         Select Case mvarFormUsageType
             Case formusageEnum.formusagePump
-                UserMsg = FlowParameterText(FlowType, 1) & ", " & PressureParameterText(PressureType, 0, 1, False) & ", " & PressureParameterText(PressureType, 0, 1, True) & ", " & EfficiencyParameterText(PowerType, 1)
+                UserMsg = FlowParameterText(FlowType, 1) & ", " & PressureParameterText(PressureType, 0, 1, False) & ", " & EfficiencyParameterText(PowerType, 1)
             Case formusageEnum.formusageHexHeatRate
                 UserMsg = FlowParameterText(FlowType, 1) & ", Heat Rate"
             Case formusageEnum.formusageNonPumpJct
