@@ -48,7 +48,7 @@ Partial Friend Class CurveFitConfigurationForm
             Case formusageEnum.formusageInsulationProperties
             Case formusageEnum.formusageSolidProperties
                 ' check if dependent upon temperature
-                StrName = CStr(CSingle(GRD_Data.get_TextMatrix(3, 1), False, False))
+                StrName = GRD_Data.get_TextMatrix(3, 1)
                 If EmptyString(StrName) Then MsgBox("Please enter a temperature value. If the properties are all constant you may enter room temperature for the value", MsgBoxStyle.Exclamation, AFTAppName) : TAB_Data.SelectedIndex = 0 : Exit Sub
         End Select
 
