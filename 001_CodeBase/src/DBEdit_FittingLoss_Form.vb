@@ -132,6 +132,8 @@ Friend Class DBEdit_FittingLoss_Form
                     .SelectedItem = .AFTList.Item(0)
                 End With
             Else 'not loss type
+                CMB_SubType.bindStart()
+                CMB_SubType.bindEnd()
             End If
             EnableComboBox(CMB_SubType, False, False)
 
@@ -884,6 +886,7 @@ Friend Class DBEdit_FittingLoss_Form
                 End If
 
                 Dim FittingLossAddItem As New FittingLossItem
+                Try
                 With FittingLossAddItem
                     ' A row with an unrecognised category, an unrecognised geometry or a negative
                     ' constant loss is logged and skipped with Continue Do. It never reaches
@@ -950,6 +953,11 @@ Friend Class DBEdit_FittingLoss_Form
 
                     .Reference = CommaTextValue
                 End With
+                Catch ex As IndexOutOfRangeException
+                    ResultsString = "Line " & ToSTR(LineCounter) & ": Missing Columns. Cannot Add"
+                    AddLossListErrs.Add(ResultsString)
+                    Continue Do
+                End Try
 
                 ' The log shows the raw line, reference included.
                 ResultsString = "Line " & ToSTR(LineCounter) & ": " & CSVLine
@@ -1054,6 +1062,7 @@ Friend Class DBEdit_FittingLoss_Form
                                         ' WorkingLossIndex when no edit is in progress. The edit
                                         ' handler then loads that index.
                                         TVW_AddLosses.SelectedNode = point03
+                                        If WorkingLossIndex > 0 AndAlso AddLossMgr.AddLossItem(WorkingLossIndex).ReadOnly_AddLoss Then Exit Sub
                                         BTN_Edit_Click(Nothing, Nothing)
                                         Exit Sub
                                     End If
