@@ -195,7 +195,7 @@ Partial Friend Class DBEdit_Material_Form
         End If
         ' The diameter must be strictly positive, while the roughness check below rejects only
         ' negatives, so a zero roughness passes.
-        If (CSingle(TXT_InnerDiameter.Text) <= 0 And LBL_InnerDiameter.Enabled = True) Then
+        If (LBL_InnerDiameter.Enabled = True AndAlso (String.IsNullOrWhiteSpace(TXT_InnerDiameter.Text) OrElse CSingle(TXT_InnerDiameter.Text) <= 0)) Then
             IsValidData = False
             ErrorMessage = "A valid Diameter was not entered."
             ShowMessage(ErrorMessage, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me)
@@ -211,7 +211,7 @@ Partial Friend Class DBEdit_Material_Form
         End If
         ' Wall thickness is optional: a blank box passes and only a non-positive entry is
         ' rejected.
-        If (Not String.IsNullOrWhiteSpace(TXT_WallThickness.Text) And CSingle(TXT_WallThickness.Text) <= 0 And LBL_WallThickness.Enabled = True) Then
+        If (Not String.IsNullOrWhiteSpace(TXT_WallThickness.Text) AndAlso CSingle(TXT_WallThickness.Text) <= 0 AndAlso LBL_WallThickness.Enabled = True) Then
             IsValidData = False
             ErrorMessage = "Valid Wall Thickness was not entered."
             ShowMessage(ErrorMessage, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me)
@@ -225,7 +225,7 @@ Partial Friend Class DBEdit_Material_Form
             End With
             Exit Sub
         End If
-        If (CSingle(TXT_Roughness.Text) < 0 And LBL_Roughness.Enabled = True) Then
+        If (LBL_Roughness.Enabled = True AndAlso Not String.IsNullOrWhiteSpace(TXT_Roughness.Text) AndAlso CSingle(TXT_Roughness.Text) < 0) Then
             IsValidData = False
             ErrorMessage = "Valid Roughness was not entered."
             ShowMessage(ErrorMessage, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me)
@@ -258,14 +258,15 @@ Partial Friend Class DBEdit_Material_Form
                     IsValidData = False
                     ErrorMessage = "No Friction Value data was entered."
                     ShowMessage(ErrorMessage, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me)
-                    With TXT_FrictionDescription
+                    With TXT_Roughness
                         If .Enabled = True And .Visible = True Then
                             .Focus()
                         End If
                     End With
                     Exit Sub
             End Select
-        ElseIf LBL_Material.Enabled Then
+        End If
+        If LBL_Material.Enabled Then
             If DBCustom_Mod.GetMatNameIndex(TXT_Material.Text) > 0 Then
                 IsValidData = False
                 ErrorMessage = "'" & TXT_Material.Text & "' is already in use as a Pipe Material Name. Please specify a different Name."
@@ -598,7 +599,8 @@ Partial Friend Class DBEdit_Material_Form
                     Call CommonControls.EnableTextBox(TXT_Size, True, False, False)
                     LBL_Size.Enabled = True
                 Case editEnum.editDiameter
-                    CMB_Geometry.SelectedIndex = getGeometryIndex()
+                    CMB_Geometry.SelectedIndex = Geometry
+                    If getGeometryIndex() = PipeGeometry.pggCircular Or getGeometryIndex() = PipeGeometry.pggCoil Then LBL_InnerDiameter.Enabled = True
                     Call CommonControls.EnableTextBox(TXT_WallThickness, True, False, False)
                     LBL_WallThickness.Enabled = True
                     CMB_WallThicknessUnits.Enabled = True
@@ -723,6 +725,8 @@ Partial Friend Class DBEdit_Material_Form
                             InnerDiameter = Units_Mod.Convert_From_Feet(CMB_InnerDiameterUnits.Text) * (NonCylinder1 - NonCylinder2)
                         Case PipeGeometry.pggNonCircular
                             Call CommonControls.CheckParameterMagnitude(TXT_NonCylinder1, "Coil Diameter", 0, GlobalDeclarations.magnitudeValueTypeEnum.IsNotEqualTo, 0, GlobalDeclarations.magnitudeValueTypeEnum.IsLessThanOrEqualTo, Cancel)
+                            If Cancel Then Exit Sub
+                            Call CommonControls.CheckParameterMagnitude(TXT_NonCylinder2, "Wetted Perimeter", 0, GlobalDeclarations.magnitudeValueTypeEnum.IsNotEqualTo, 0, GlobalDeclarations.magnitudeValueTypeEnum.IsLessThanOrEqualTo, Cancel)
                             If Cancel Then Exit Sub
                             FlowArea = Units_Mod.Convert_To_Feet_Squared(CMB_NonCylinder1Units.Text) * CSingle(TXT_NonCylinder1.Text)
                             WettedPerimeter = Units_Mod.Convert_To_Feet(CMB_NonCylinder2Units.Text) * CSingle(TXT_NonCylinder2.Text)

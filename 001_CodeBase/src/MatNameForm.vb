@@ -257,9 +257,9 @@ Partial Friend Class MatNameForm
                     End With
                     Exit Sub
             End Select
-        ElseIf LBL_Material.Enabled Then
-            ' A positive index from GetMatNameIndex is treated as the name being taken. This sits
-            ' in the ElseIf, so it runs only when the blank-roughness branch above is not entered.
+        End If
+        If LBL_Material.Enabled Then
+            ' A positive index from GetMatNameIndex is treated as the name being taken.
             If GetMatNameIndex(TXT_Material.Text) > 0 Then
                 PassCheck = False
                 MsgString = "'" & TXT_Material.Text & "' is already in use as a Pipe Material Name. Please specify a different Name."
@@ -801,9 +801,9 @@ Partial Friend Class MatNameForm
                             ' Annulus: outer ID minus inner OD. Example: 4 in and 2 in give 2 in.
                             HydDiameter = Convert_From_Feet(CMB_InnerDiameterUnits.Text) * (Heightin - WidthIn)
                         Case 2  'partially filled annular flow
-                            ' Only the flow area goes through CheckParameterMagnitude; the wetted
-                            ' perimeter is read as entered.
                             CheckParameterMagnitude(TXT_NonCylinder1, "Flow Area", 0, 1, 0, 2, ParameterRejected, False)
+                            If ParameterRejected Then Exit Sub
+                            CheckParameterMagnitude(TXT_NonCylinder2, "Wetted Perimeter", 0, 1, 0, 2, ParameterRejected, False)
                             If ParameterRejected Then Exit Sub
 
                             FlowAreaIn = Convert_To_Feet_Squared(CMB_NonCylinder1Units.Text) * CSingle(TXT_NonCylinder1.Text, False, False)
