@@ -140,6 +140,7 @@ Partial Friend Class DBManage_Component_Form
                 TVW_JunctionTypes.SelectedNode.Text = NewName
             End If
         End If
+        NameForm.Dispose()
         System.Windows.Forms.Cursor.Current = Cursors.Default
     End Sub
 
