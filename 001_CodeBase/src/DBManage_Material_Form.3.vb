@@ -184,6 +184,7 @@ Partial Friend Class DBManage_Material_Form
             Call SB.Append("Model=     ").AppendLine(.SelectedItems(0).SubItems(1).Text)
             Call SB.Append("Value=     ").AppendLine(.SelectedItems(0).SubItems(2).Text)
             DispStr = SB.ToString
+            SB.Length = 0
         End With
 		' Button2 makes No the default, so pressing Enter does not delete.
 		Ans = ShowMessage(DispStr, MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button2, Nothing)
