@@ -103,11 +103,12 @@ Partial Friend Class DBManage_Material_Form
 
             Dim XMax As Single = PipeMaterialList(CurrentMaterialIndex).MaxTemp
             Dim XMin As Single = PipeMaterialList(CurrentMaterialIndex).MinTemp
-            ' The 0.000001 trim keeps the step non-zero when MaxTemp equals MinTemp, so the loop
-            ' below still ends; that case gives a small negative step and plots a single point.
+            ' When MaxTemp equals MinTemp the step is set large enough to move past XMax, so the
+            ' loop below ends after plotting a single point.
             ' Example: 0 to 100 with 50 table points gives a step of about 2 and about 51 plotted
             ' points.
             Dim XStep As Single = (XMax - XMin - 0.000001) / ParameterData.MaxDataPointsInTablesThisModel 'Temperature Range (low to high)/Max points to graph/Min temp change per pnt
+            If XMax = XMin Then XStep = Math.Abs(XMin) + 1
             With .GRA_Curve
                 .AxisX.WholeRange.SetMinMaxValues(XMin, XMax)
                 Dim Series1 As DevExpress.XtraCharts.Series

@@ -704,6 +704,7 @@ Friend Class FluidEditListForm
                 'the increments between end points has to be such that
                 'the second end point is not missed.
                 Padding = (SecondFluidVar - FirstFluidVar - 0.000001) / GeneralPref.MaxDataPointsInTables
+                If SecondFluidVar = FirstFluidVar Then Padding = Math.Abs(FirstFluidVar) + 1
                 .ChartArea.AxisX.SetMinMax(FirstFluidVar, SecondFluidVar)
 
 

@@ -284,9 +284,10 @@ Friend Class InsulationEditListForm
                     ' Leaves headroom of one millionth so rounding in the Single loop counter
                     ' still lets the sweep reach the top of the range. Example: 0 to 100 with 100
                     ' table points gives a step of 0.99999999, so about 101 points, the last just
-                    ' under 100. If TMax equals TMin the step is negative and only one point is
-                    ' plotted.
+                    ' under 100. If TMax equals TMin the step is set large enough to move past
+                    ' TMax, so only one point is plotted.
                     TStep = (TMax - TMin - 0.000001) / GeneralPref.MaxDataPointsInTables
+                    If TMax = TMin Then TStep = Math.Abs(TMin) + 1
                     .ChartArea.AxisX.SetMinMax(TMin, TMax)
                     Dim series As New C1.Win.C1Chart.ChartDataSeries
                     For T = TMin To TMax Step TStep

@@ -108,6 +108,7 @@ Partial Friend Class MaterialEditForm
                 ' point stays inside the loop. Example: minT 0, maxT 100, 50 points gives a step
                 ' of about 1.99999998 and 51 points, the last at about 99.999999.
                 deltaT = (maxT - minT - 0.000001) / GeneralPref.MaxDataPointsInTables
+                If maxT = minT Then deltaT = Math.Abs(minT) + 1
                 .ChartArea.AxisX.SetMinMax(minT, maxT)
 
                 data = New ChartDataSeries
