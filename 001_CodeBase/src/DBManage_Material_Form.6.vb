@@ -282,6 +282,8 @@ Partial Friend Class DBManage_Material_Form
 
         If eventArgs.Modifiers = System.Windows.Forms.Keys.Control And eventArgs.KeyCode = System.Windows.Forms.Keys.K Then
         ElseIf KeyCode = CInt(System.Windows.Forms.Keys.F1) Then : KeyCode = 0
+            eventArgs.Handled = True
+            eventArgs.SuppressKeyPress = True
         End If
 
     End Sub
