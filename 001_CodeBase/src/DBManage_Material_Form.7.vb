@@ -136,9 +136,9 @@ Partial Friend Class DBManage_Material_Form
         ' Needs at least one selected item in the list; the index is parsed from that item's Tag.
         TempLine = CStr(LVW_InsulationDataSets.SelectedItems(0).Tag)
         ModelFileRead_Mod.GetStringData(TempLine, StartIndex, CType(SepType, GlobalDeclarations.sepTypeEnum), SepChar, 0, True)
-        ' Only the last character of SepChar is converted, so the index read here is a single
-        ' digit.
-        Return CommonNumbers.CInteger(CommonStrings.RightX(SepChar, 1), False)
+        ' The tag is a letter followed by the index, as in "i12", so everything after the first
+        ' character is converted and the index read here may have several digits.
+        Return CommonNumbers.CInteger(Mid(SepChar, 2), False)
     End Function
 
 End Class

@@ -153,7 +153,7 @@ Partial Friend Class MaterialEditForm
         ' Throws if no insulation set is selected. The index comes from piece 1 of the item's Tag,
         ' not from the item's position in the list.
         READMOD.GetStringData(CStr(LVW_InsulationDataSets.SelectedItems(0).Tag), 1, GlobalMod.sepTypeEnum.sepGeneral, StrPiece, PieceLength, True)
-        GetInsulationIndex = CInteger(CommonStrings.RightX(StrPiece, 1), False)
+        GetInsulationIndex = CInteger(Mid(StrPiece, 2), False)
 
     End Function
 
