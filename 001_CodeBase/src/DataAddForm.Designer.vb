@@ -198,7 +198,7 @@ Partial Class DataAddForm
         '
         Me.BTN_Help.BackColor = System.Drawing.SystemColors.Control
         Me.BTN_Help.Cursor = System.Windows.Forms.Cursors.Default
-        Me.BTN_Help.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.BTN_Help.DialogResult = System.Windows.Forms.DialogResult.None
         Me.BTN_Help.ForeColor = System.Drawing.SystemColors.ControlText
         Me.BTN_Help.Location = New System.Drawing.Point(290, 95)
         Me.BTN_Help.Name = "BTN_Help"
@@ -276,7 +276,7 @@ Partial Class DataAddForm
         Me.AcceptButton = Me.BTN_OK
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         Me.BackColor = System.Drawing.SystemColors.Control
-        Me.CancelButton = Me.BTN_Help
+        Me.CancelButton = Me.BTN_Cancel
         Me.ClientSize = New System.Drawing.Size(390, 301)
         Me.ControlBox = False
         Me.Controls.Add(Me.CMB_DataBase)
