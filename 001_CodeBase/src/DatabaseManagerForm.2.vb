@@ -33,7 +33,7 @@ Partial Friend Class DatabaseManagerForm
 
     Dim FileName As String
     Dim Setting, FoundFlg, IsMEANSDB As Boolean
-    Dim EngDBConnectString, strLine, DBLine, EngConnectString, EngFileName, EngDBDesc As String
+    Dim EngDBConnectString, strLine, DBLine, EngConnectString, EngFileName, EngDBDesc, CostDBLinkDesc As String
     Dim NewNode As TreeNode
     Dim Ans As MsgBoxResult
     Dim filenum As Integer
@@ -70,7 +70,7 @@ Partial Friend Class DatabaseManagerForm
     End If
 
     'A MEANS cost database is identified by its file extension.
-    If InStr(FileName, ".mcd") <> 0 Then
+    If InStr(FileName, ".mcd", CompareMethod.Text) <> 0 Then
       IsMEANSDB = True
     Else
       IsMEANSDB = False
@@ -145,8 +145,8 @@ Partial Friend Class DatabaseManagerForm
     'Determine whether the database has sections.
     TestCostDB = New CDatabaseObject
     ' Connect string fields are "0", name, category, source type and description. If the cost file
-    ' is connected further down, this same string gets ",None," and the engineering file name
-    ' appended, so it must be built here first.
+    ' is connected further down, this same string, with its description brought up to date, gets
+    ' ",None," and the engineering file name appended, so it must be built here first.
     EngConnectString = "0"
     If IsMEANSDB Then
       EngConnectString = EngConnectString & "," & GetDBName(FileName, True)
@@ -156,6 +156,7 @@ Partial Friend Class DatabaseManagerForm
       EngConnectString = EngConnectString & "," & ToSTR(CDatabaseObject.dbcategoryEnum.dbcategoryCost)
     End If
     EngConnectString = EngConnectString & "," & ToSTR(CDatabaseObject.dbsourcetypeEnum.dbsourcetypeNetworkUser)
+    CostDBLinkDesc = EngDBDesc
     EngConnectString = EngConnectString & "," & EngDBDesc
     TestCostDB.ParseDBInfo(EngConnectString, FileName)
     ' IsValidDBFile(False) fails when the file has no database sections, even if the header check
@@ -254,6 +255,7 @@ Partial Friend Class DatabaseManagerForm
           Else
             'The user canceled the form and we don't
             'ask them to add another database
+            .Dispose()
             Return
           End If
 
@@ -262,6 +264,7 @@ Partial Friend Class DatabaseManagerForm
           ' As for the added parent above, the description is derived from the selected file name.
           EngDBDesc = GetDBName(EngFileName, False)
           FoundFlg = True
+          .Dispose()
         End With
       End If
 
@@ -333,7 +336,7 @@ Partial Friend Class DatabaseManagerForm
     If Setting Then
       ' The appended fields turn the section-test string into the cost-to-engineering connection
       ' line. In this line the parent file name is the last field.
-      EngConnectString = EngConnectString & ",None"
+      EngConnectString = Strings.Left(EngConnectString, Len(EngConnectString) - Len(CostDBLinkDesc)) & EngDBDesc & ",None"
       EngConnectString = EngConnectString & "," & EngFileName
       SetNewConnectedDB(EngConnectString, FileName)
     End If
