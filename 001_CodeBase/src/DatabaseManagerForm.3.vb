@@ -127,6 +127,9 @@ Partial Friend Class DatabaseManagerForm
 					ReDim Preserve CostDBEngLinkFilename(NumCostDBs)
 					ReDim Preserve CostDBEngLinkDesc(NumCostDBs)
 					ReDim Preserve CostDBSourceType(NumCostDBs)
+					For Each ChildNode As System.Windows.Forms.TreeNode In TVW_AvailableDB.SelectedNode.Nodes
+						If CInt(ChildNode.Tag) > iNode Then ChildNode.Tag = CStr(CInt(ChildNode.Tag) - 1)
+					Next ChildNode
 				End If
 
 				Call RemoveDatabaseObject(TempFilename)
@@ -481,10 +484,9 @@ Partial Friend Class DatabaseManagerForm
 		ErrString = "Error validating data."
 
 		With GRD_GlobalMultipliers
-			' A blank entry is accepted here without any numeric check.
+			' A blank entry is treated as non-numeric.
 			If Len(.EditText) = 0 Then
-				' do nothing - allow blank values.
-				Exit Sub
+				NonNumeric = True
 
 			Else
 				Select Case eventArgs.Col
