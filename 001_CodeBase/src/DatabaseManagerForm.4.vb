@@ -212,6 +212,7 @@ Partial Friend Class DatabaseManagerForm
                         ' The file is opened shared and read-only, and it is closed again after
                         ' each section.
                         FileOpen(DBFileNum, SourceDBName, OpenMode.Input, OpenAccess.Default, OpenShare.Shared)
+                        Try
 
                         Dim DataLine As String
                         Dim SecID As Integer
@@ -303,8 +304,10 @@ Partial Friend Class DatabaseManagerForm
 
                         End Select
 
+                        Finally
                         'Close the file
                         FileClose(DBFileNum)
+                        End Try
 
 
                     End If 'Check for file existance
@@ -371,6 +374,7 @@ Partial Friend Class DatabaseManagerForm
         Dim msgText As String
 
         Dim DeleteAllLinkedCDBs As Boolean
+        Dim KeepEngDB As Boolean
         Dim tnode As TreeNode
         Dim subNode As TreeNode
         Dim DBName As String
@@ -407,7 +411,7 @@ Partial Friend Class DatabaseManagerForm
 
                 If MsgResult = MsgBoxResult.No Then Exit Sub
 
-                DeleteAllLinkedCDBs = False
+                KeepEngDB = True
             End If
 
         End With
@@ -433,7 +437,7 @@ Partial Friend Class DatabaseManagerForm
             End With
         End If
 
-        If DeleteAllLinkedCDBs Then
+        If DeleteAllLinkedCDBs And Not KeepEngDB Then
 
             'Remove the engineering database object
             RemoveCostDBInfoItem(DBIndex)
@@ -599,9 +603,7 @@ Partial Friend Class DatabaseManagerForm
             Case 1, 2, 3, 19, 20
                 CUSTOM.ListDBSectionItems(LST_TargetDBItems, TempTargetDBObj.FileName, 0, SectionCode, VStopUse, NumTargetDBItems, TargetDBDataLine, TargetDBItemName, FirstError, True)
                 ' Item deletion is enabled only when the listed section has items.
-                If NumTargetDBItems > 0 Then
-                    BTN_DeleteTargetItem.Enabled = True
-                End If
+                BTN_DeleteTargetItem.Enabled = (NumTargetDBItems > 0)
             Case Else
 
                 With LST_TargetDBItems
