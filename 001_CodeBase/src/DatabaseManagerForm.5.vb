@@ -605,6 +605,7 @@ Partial Friend Class DatabaseManagerForm
         Dim f As New ShowDBForm
         dbid = GetAvailableIndex(descrip)
         If dbid = 0 Then
+            f.Dispose()
             Exit Sub
         ElseIf dbid > 0 Then
             filename = EngDBFilename(dbid)
@@ -616,6 +617,7 @@ Partial Friend Class DatabaseManagerForm
             .ShowPredefinedFile(Me, filename, descrip)
         End With
         f.ShowDialog(Me)
+        f.Dispose()
         Cursor.Current = Cursors.Default
     End Sub
 
@@ -680,7 +682,9 @@ Partial Friend Class DatabaseManagerForm
             MsgBox("The source and target databases are the same.", MsgBoxStyle.Exclamation, AFTAppName)
         Else
             ' Items are copied to the target before they are erased from the source.
+            Err.Clear()
             ChangeDBSectionItems(dbmChangeMode.dbmCopyItems, TargetFileName, DBSectionNum)
+            If Err.Number <> 0 Then Exit Sub
             ChangeDBSectionItems(dbmChangeMode.dbmEraseMovedItems, LBL_SourceDBFileName.Text, DBSectionNum)
             'repopulate source section list
             SwitchFlag = True
