@@ -154,7 +154,7 @@ Friend Class DatabaseSelectionForm
 
     '--------------------------------------------------------------------------------------
     Private Sub LST_Databases_DoubleClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles LST_Databases.DoubleClick
-        BTN_Select_Click(BTN_Select, New System.EventArgs())
+        If BTN_Select.Enabled Then BTN_Select_Click(BTN_Select, New System.EventArgs())
     End Sub
     '--------------------------------------------------------------------------------------
     Public Sub LoadDBList()
