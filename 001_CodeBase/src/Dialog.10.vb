@@ -50,6 +50,7 @@ Partial Module Dialog
 			End If
 			BrowseToFile = System.Windows.Forms.DialogResult.Cancel
 		End If
+		Odlg.Dispose()
     End Function
 
 
