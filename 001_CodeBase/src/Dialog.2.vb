@@ -291,7 +291,7 @@ Partial Module Dialog
             If Len(ErrMsg) = 0 Then
                 ErrMsg = "Reference Data"
                 Call LoadReference(FileNum, ErrorFlag)
-                If ErrorCode = -1 Then GoTo ReadErrorGUI
+                If ErrorFlag = -1 Then GoTo ReadErrorGUI
                 ' The file stays open until the reference data has been read, and is closed here
                 ' only on the success path.
                 Call FileClose(FileNum)
@@ -391,7 +391,7 @@ ReadErrorGUI:
             DialogResult = .ShowDialog()
         End With
         If DialogResult = Windows.Forms.DialogResult.OK Then
-            FORMGraph.GRA_Data.ExportToImage(FORMMDI.CMDialogSave.FileName, System.Drawing.Imaging.ImageFormat.Jpeg)
+            FORMGraph.GRA_Data.ExportToImage(FORMMDI.CMDialogSave.FileName, New System.Drawing.Imaging.ImageFormat() {System.Drawing.Imaging.ImageFormat.Wmf, System.Drawing.Imaging.ImageFormat.Bmp, System.Drawing.Imaging.ImageFormat.Jpeg, System.Drawing.Imaging.ImageFormat.Gif}(FORMMDI.CMDialogSave.FilterIndex - 1))
         End If
     End Sub
 
