@@ -113,7 +113,7 @@ Partial Module Dialog
 			Msg = "Arrow Version 1 input files must be converted before they can be used."
 			Msg = Msg & vbNewLine & vbNewLine & "Please run the RENVEVIA File Conversion application located in the same folder as "
 			Msg = Msg & AFTAppName & ". Click Help for additional infomation."
-			COMMON.ShowMessage(Msg, MessageBoxIcon.Exclamation, MsgBoxStyle.DefaultButton3 + MsgBoxStyle.Exclamation, -1)
+			COMMON.ShowMessage(Msg, MessageBoxIcon.Exclamation, MessageBoxButtons.OK, -1)
 			ErrorFlag = -1
 			ReturnVal = False
 		ElseIf FileVer > GetAppVersion("") And (Not FileFromOtherApp) Then 
