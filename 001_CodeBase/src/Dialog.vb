@@ -102,6 +102,8 @@ Partial Module Dialog
                 If .ShowDialog() = Windows.Forms.DialogResult.OK Then
                     'The OK button was pressed, change the font
                     LocalFont = .Font
+                Else
+                    CancelOp = True
                 End If
 
             End With
@@ -547,7 +549,7 @@ Partial Module Dialog
                         Dim frmGeneralOptions As GeneralOptionsForm = New GeneralOptionsForm
                         ' Takes the user name from the text after the last "User: " in the lock
                         ' file. That is the last line written at the end of this function.
-                        Dim lockingUsername As String = filelockinfo.Substring(filelockinfo.LastIndexOf("User: ") + 7)
+                        Dim lockingUsername As String = filelockinfo.Substring(filelockinfo.LastIndexOf("User: ") + 6)
                         If lockingUsername.Contains("\"c) Then
                             ' Keeps only the part after the last backslash, dropping any domain
                             ' prefix from My.User.Name.
