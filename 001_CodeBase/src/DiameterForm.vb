@@ -504,7 +504,8 @@ Friend Class DiameterForm
                 Case GeomArea
                     Call CheckParameterMagnitude(TXT_NonCylinder1, "Coil Diameter", 0, validTypePositive, 0, validTypeNone, senderr, False)
                     If senderr Then Exit Sub
-
+                    Call CheckParameterMagnitude(TXT_NonCylinder2, "Wetted Perimeter", 0, validTypePositive, 0, validTypeNone, senderr, False)
+                    If senderr Then Exit Sub
 
                     num = Convert_To_Feet_Squared(CMB_NonCylinder1Units.Text) * CSingle((TXT_NonCylinder1.Text), False, False)
                     den = Convert_To_Feet(CMB_NonCylinder2Units.Text) * CSingle((TXT_NonCylinder2.Text), False, False)
