@@ -46,16 +46,16 @@ Friend Class DuctSizeForm
           With .TXT_MaxHeight
             If .Visible = True And .Enabled = True Then .Focus()
           End With
-        ' Maximum and minimum are compared as entered text, and the increment must read exactly
-        ' "0" to match.
-        ElseIf .TXT_MaxWidth.Text <> .TXT_MinWidth.Text And .TXT_IncrWidth.Text = "0" Then
+        ' Maximum and minimum are compared as entered text, and the increment is compared
+        ' by its numeric value against zero.
+        ElseIf .TXT_MaxWidth.Text <> .TXT_MinWidth.Text And CommonNumbers.CSingle(.TXT_IncrWidth.Text, False, False) = 0 Then
           strMsg = "Width increment must be greater than zero if maximum and minimum" & _
                    " duct width are different."
           blnError = True
           With .TXT_IncrWidth
             If .Visible = True And .Enabled = True Then .Focus()
           End With
-        ElseIf .TXT_MaxHeight.Text <> .TXT_MinHeight.Text And .TXT_IncrHeight.Text = "0" Then
+        ElseIf .TXT_MaxHeight.Text <> .TXT_MinHeight.Text And CommonNumbers.CSingle(.TXT_IncrHeight.Text, False, False) = 0 Then
           strMsg = "Height increment must be greater than zero if maximum and minimum" & _
                    " duct height are different."
           blnError = True
@@ -102,6 +102,7 @@ Friend Class DuctSizeForm
   End Function
   '*** Button Click ******************************
   Private Sub BTN_OK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTN_OK.Click
+    If DataOK() = False Then Exit Sub
     Me.DialogResult = Windows.Forms.DialogResult.OK
     Me.Close()
   End Sub
