@@ -137,7 +137,7 @@ Partial Friend Class DBManage_Component_Form
                 ' The old name is still the node text at this point. Renaming the node first would
                 ' pass the new name as the old one.
                 Call ChngCstmCompName(DBIndex, TVW_JunctionTypes.SelectedNode.Text, NewName, JctType, InUseFlag)
-                TVW_JunctionTypes.SelectedNode.Text = NewName
+                If InUseFlag = 0 Then TVW_JunctionTypes.SelectedNode.Text = NewName
             End If
         End If
         NameForm.Dispose()
@@ -272,6 +272,13 @@ Partial Friend Class DBManage_Component_Form
                         ' The entry is re-added only when the delete left MyCount at 0.
                         If MyCount = 0 Then
                             Call AddCustomCompData(DBIndex, 0, OldName, JcCompNum, MyCount)
+                        End If
+                        If MyCount <> 0 Then
+                            System.Windows.Forms.Cursor.Current = Cursors.Default
+                            Msg = "The library file could not be updated."
+                            ShowMessage(Msg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing)
+                            Call DestroyJctObject(0, False, MyCount, True)
+                            Exit Sub
                         End If
 
                         'Start with the next junction object so that the comparison returns true.

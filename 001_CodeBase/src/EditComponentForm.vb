@@ -181,9 +181,12 @@ Friend Class EditComponentForm
                 ' The old name still shown on the node identifies the record, so it must be passed
                 ' before the node text is overwritten. An empty new name leaves both unchanged.
                 ChngCstmCompName(DBIndex, TVW_JunctionTypes.SelectedNode.Text, TmpFrm.TXT_Name.Text, JctType, ErrNum)
-                TVW_JunctionTypes.SelectedNode.Text = TmpFrm.TXT_Name.Text
+                If ErrNum = 0 Then
+                    TVW_JunctionTypes.SelectedNode.Text = TmpFrm.TXT_Name.Text
+                End If
             End If
         End If
+        TmpFrm.Dispose()
 
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
 
@@ -383,6 +386,13 @@ Friend Class EditComponentForm
                 ' Add new custom data
                 If ErrNum = 0 Then
                     Call AddCustomCompData(DBIndex, 0, CustomName, JctIndex, ErrNum)
+                End If
+                If ErrNum <> 0 Then
+                    System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+                    TmpText = "The database file could not be updated."
+                    MsgBox(TmpText, MsgBoxStyle.ApplicationModal + MsgBoxStyle.Information + MsgBoxStyle.OKOnly, AFTAppName)
+                    DestroyJctObject(0, False, ErrNum, True)
+                    Exit Sub
                 End If
 
                 ' Find junctions in the current scenario that use this component
