@@ -16,7 +16,7 @@ Partial Friend Class ControlValveForm
 	'* ********************  Event Procedures ***************************
 	Private Sub LST_Constraints_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles LST_Constraints.SelectedIndexChanged
 		'* If No constraints are selected, then turn off the optimization tab
-		CheckOptimizationOnTab(TAB_Sizing, GetOption(FRM_Sizing, -1) - 1, GetOption(FRM_Sizing, -1), LST_Constraints.SelectedItems.Count)
+		CheckOptimizationOnTab(TAB_Sizing, GetOption(FRM_Sizing, -1) - 1, GetOption(FRM_Sizing, -1), LST_Constraints.CheckedItems.Count)
 	End Sub
 	
 	'* ******************  Sub Declarations *******************************
@@ -674,6 +674,6 @@ Partial Friend Class ControlValveForm
 		ListSelect(NO_ITEM, LST_Constraints, True)
         ' Reruns the same tab check as a constraint selection change, now that all constraints are
         ' selected.
-        CheckOptimizationOnTab(TAB_Sizing, GetOption(FRM_Sizing, -1) - 1, GetOption(FRM_Sizing, -1), LST_Constraints.SelectedItems.Count)
+        CheckOptimizationOnTab(TAB_Sizing, GetOption(FRM_Sizing, -1) - 1, GetOption(FRM_Sizing, -1), LST_Constraints.CheckedItems.Count)
 	End Sub
 End Class

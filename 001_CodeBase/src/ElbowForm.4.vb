@@ -424,7 +424,7 @@ Partial Friend Class ElbowForm
 
     End Sub
     Private Sub LST_Constraints_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles LST_Constraints.SelectedIndexChanged
-        Call CheckOptimizationOnTab(TAB_Sizing, (CommonControls.GetOption(FRM_Sizing, -1) - 1), CommonControls.GetOption(FRM_Sizing, -1), LST_Constraints.SelectedItems.Count)
+        Call CheckOptimizationOnTab(TAB_Sizing, (CommonControls.GetOption(FRM_Sizing, -1) - 1), CommonControls.GetOption(FRM_Sizing, -1), LST_Constraints.CheckedItems.Count)
     End Sub
     Private Sub SetConnectedPipeData()
 

@@ -622,17 +622,17 @@ ExitFunction:
         Call ListSelect(-1, LST_Constraints, True)
         ' After any change in constraint selection, the sizing tab indicator is recomputed from
         ' the sizing option, the cost option and the number of selected constraints.
-        CheckOptimizationOnTab(TAB_Sizing, GetOption(FRM_Sizing, -1), GetOption(FRM_Cost, -1), LST_Constraints.SelectedIndices.Count)
+        CheckOptimizationOnTab(TAB_Sizing, GetOption(FRM_Sizing, -1), GetOption(FRM_Cost, -1), LST_Constraints.CheckedItems.Count)
     End Sub
 
     Private Sub BTN_SelectConstraint_None_Click(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs) Handles BTN_SelectConstraint_None.Click
         Call ListSelect(0, LST_Constraints, True)
-        CheckOptimizationOnTab(TAB_Sizing, GetOption(FRM_Sizing, -1), GetOption(FRM_Cost, -1), LST_Constraints.SelectedIndices.Count)
+        CheckOptimizationOnTab(TAB_Sizing, GetOption(FRM_Sizing, -1), GetOption(FRM_Cost, -1), LST_Constraints.CheckedItems.Count)
     End Sub
 
     Private Sub BTN_SelectConstraint_Invert_Click(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs) Handles BTN_SelectConstraint_Invert.Click
         Call ListSelect(1, LST_Constraints, True)
-        CheckOptimizationOnTab(TAB_Sizing, GetOption(FRM_Sizing, -1), GetOption(FRM_Cost, -1), LST_Constraints.SelectedIndices.Count)
+        CheckOptimizationOnTab(TAB_Sizing, GetOption(FRM_Sizing, -1), GetOption(FRM_Cost, -1), LST_Constraints.CheckedItems.Count)
     End Sub
 
     Private Sub OPT_IncludeCost_All_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles OPT_IncludeCost_All.CheckedChanged
@@ -641,21 +641,21 @@ ExitFunction:
         If Not OPT_IncludeCost_All.Checked = True Then Exit Sub
 
         SetupCostDBAndSizeRangeSet()
-        CheckOptimizationOnTab(TAB_Sizing, GetOption(FRM_Sizing, -1), GetOption(FRM_Cost, -1), LST_Constraints.SelectedIndices.Count)
+        CheckOptimizationOnTab(TAB_Sizing, GetOption(FRM_Sizing, -1), GetOption(FRM_Cost, -1), LST_Constraints.CheckedItems.Count)
     End Sub
 
     Private Sub OPT_IncludeCost_DoNotInclude_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles OPT_IncludeCost_DoNotInclude.CheckedChanged
         If Not OPT_IncludeCost_DoNotInclude.Checked = True Then Exit Sub
 
         SetupCostDBAndSizeRangeSet()
-        CheckOptimizationOnTab(TAB_Sizing, GetOption(FRM_Sizing, -1), GetOption(FRM_Cost, -1), LST_Constraints.SelectedIndices.Count)
+        CheckOptimizationOnTab(TAB_Sizing, GetOption(FRM_Sizing, -1), GetOption(FRM_Cost, -1), LST_Constraints.CheckedItems.Count)
     End Sub
 
     Private Sub OPT_IncludeCost_ReportOnly_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles OPT_IncludeCost_ReportOnly.CheckedChanged
         If Not OPT_IncludeCost_ReportOnly.Checked = True Then Exit Sub
 
         SetupCostDBAndSizeRangeSet()
-        CheckOptimizationOnTab(TAB_Sizing, GetOption(FRM_Sizing, -1), GetOption(FRM_Cost, -1), LST_Constraints.SelectedIndices.Count)
+        CheckOptimizationOnTab(TAB_Sizing, GetOption(FRM_Sizing, -1), GetOption(FRM_Cost, -1), LST_Constraints.CheckedItems.Count)
     End Sub
 
     Private Sub OPT_Linking_NoLink_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles OPT_Linking_NoLink.CheckedChanged
@@ -718,14 +718,14 @@ ExitFunction:
         If Not OPT_Optimize_Optimize.Checked = True Then Exit Sub
 
         Call SetOptControls()
-        CheckOptimizationOnTab(TAB_Sizing, GetOption(FRM_Sizing, -1), GetOption(FRM_Cost, -1), LST_Constraints.SelectedIndices.Count)
+        CheckOptimizationOnTab(TAB_Sizing, GetOption(FRM_Sizing, -1), GetOption(FRM_Cost, -1), LST_Constraints.CheckedItems.Count)
     End Sub
 
     Private Sub OPT_Optimize_DoNotOptimize_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles OPT_Optimize_DoNotOptimize.CheckedChanged
         If Not OPT_Optimize_DoNotOptimize.Checked = True Then Exit Sub
 
         Call SetOptControls()
-        CheckOptimizationOnTab(TAB_Sizing, GetOption(FRM_Sizing, -1), GetOption(FRM_Cost, -1), LST_Constraints.SelectedIndices.Count)
+        CheckOptimizationOnTab(TAB_Sizing, GetOption(FRM_Sizing, -1), GetOption(FRM_Cost, -1), LST_Constraints.CheckedItems.Count)
     End Sub
 
 #End Region

@@ -177,7 +177,7 @@ Partial Friend Class PipeForm
     Private Sub LST_Constraints_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles LST_Constraints.SelectedIndexChanged
         ' The number of selected constraints is passed so the tab can reflect whether any are
         ' chosen.
-        CheckOptimizationOnTab(Me.TAB_Sizing, CommonControls.GetOption(FRM_Sizing, -1), CommonControls.GetOption(FRM_Cost, -1), LST_Constraints.SelectedIndices.Count)
+        CheckOptimizationOnTab(Me.TAB_Sizing, CommonControls.GetOption(FRM_Sizing, -1), CommonControls.GetOption(FRM_Cost, -1), LST_Constraints.CheckedItems.Count)
     End Sub
 
     Private Sub TXT_C1_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles TXT_C1.TextChanged

@@ -21,7 +21,7 @@ Partial Friend Class PumpForm
         ' The constraint count decides the optimization state on the sizing tab. Both the option
         ' index and the index before it are passed.
         CheckOptimizationOnTab(TAB_Sizing, GetOption(FRM_Sizing, -1) - 1, GetOption(FRM_Sizing, -1), _
-                               LST_Constraints.SelectedItems.Count)
+                               LST_Constraints.CheckedItems.Count)
     End Sub
 
 #End Region

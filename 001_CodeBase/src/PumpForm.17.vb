@@ -378,7 +378,7 @@ Partial Friend Class PumpForm
         ' The sizing tab marker is recomputed from the sizing option and the new count of selected
         ' constraints.
         CheckOptimizationOnTab(Me.TAB_Sizing, GetOption(Me.FRM_Sizing, -1) - 1, _
-                                   GetOption(Me.FRM_Sizing, -1), Me.LST_Constraints.SelectedItems.Count)
+                                   GetOption(Me.FRM_Sizing, -1), Me.LST_Constraints.CheckedItems.Count)
 
     End Sub
 
@@ -387,7 +387,7 @@ Partial Friend Class PumpForm
         ' The sizing tab marker is recomputed from the sizing option and the new count of selected
         ' constraints.
         CheckOptimizationOnTab(Me.TAB_Sizing, GetOption(Me.FRM_Sizing, -1) - 1, _
-                                GetOption(Me.FRM_Sizing, -1), Me.LST_Constraints.SelectedItems.Count)
+                                GetOption(Me.FRM_Sizing, -1), Me.LST_Constraints.CheckedItems.Count)
 
     End Sub
 
@@ -396,7 +396,7 @@ Partial Friend Class PumpForm
         ' The sizing tab marker is recomputed from the sizing option and the new count of selected
         ' constraints.
         CheckOptimizationOnTab(Me.TAB_Sizing, GetOption(Me.FRM_Sizing, -1) - 1, _
-                                 GetOption(Me.FRM_Sizing, -1), Me.LST_Constraints.SelectedItems.Count)
+                                 GetOption(Me.FRM_Sizing, -1), Me.LST_Constraints.CheckedItems.Count)
 
     End Sub
 
@@ -552,7 +552,7 @@ Partial Friend Class PumpForm
 
         End If
         CheckOptimizationOnTab(Me.TAB_Sizing, GetOption(Me.FRM_Sizing, -1) - 1, _
-                                GetOption(Me.FRM_Sizing, -1), Me.LST_Constraints.SelectedItems.Count)
+                                GetOption(Me.FRM_Sizing, -1), Me.LST_Constraints.CheckedItems.Count)
 
     End Sub
 
@@ -568,7 +568,7 @@ Partial Friend Class PumpForm
 
         End If
         CheckOptimizationOnTab(Me.TAB_Sizing, GetOption(Me.FRM_Sizing, -1) - 1, _
-                                   GetOption(Me.FRM_Sizing, -1), Me.LST_Constraints.SelectedItems.Count)
+                                   GetOption(Me.FRM_Sizing, -1), Me.LST_Constraints.CheckedItems.Count)
 
 
     End Sub
@@ -579,7 +579,7 @@ Partial Friend Class PumpForm
         Me.LST_CostsInfo.Enabled = False
         Me.BTN_SetJctCost.Enabled = False
         CheckOptimizationOnTab(Me.TAB_Sizing, GetOption(Me.FRM_Sizing, -1) - 1, _
-                                   GetOption(Me.FRM_Sizing, -1), Me.LST_Constraints.SelectedItems.Count)
+                                   GetOption(Me.FRM_Sizing, -1), Me.LST_Constraints.CheckedItems.Count)
 
     End Sub
 

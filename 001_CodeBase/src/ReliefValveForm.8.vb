@@ -362,7 +362,7 @@ Partial Friend Class ReliefValveForm
     Private Sub LST_Constraints_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles LST_Constraints.SelectedIndexChanged
         ' The sizing tab state is rechecked after every selection change, using the selected
         ' constraint count.
-        JUNCTION.CheckOptimizationOnTab(TAB_Sizing, GetOption(FRM_Sizing) - 1, GetOption(FRM_Sizing), LST_Constraints.SelectedItems.Count)
+        JUNCTION.CheckOptimizationOnTab(TAB_Sizing, GetOption(FRM_Sizing) - 1, GetOption(FRM_Sizing), LST_Constraints.CheckedItems.Count)
 
     End Sub
     Private Sub GRD_TransientData_ClosingTransient_BeforeEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles GRD_TransientData_ClosingTransient.BeforeEdit
@@ -439,15 +439,15 @@ Partial Friend Class ReliefValveForm
         CommonControls.ListSelect(SelectionObjectEnum.All, LST_Constraints, True)
         ' The check also runs here after the bulk selection change, so the tab reflects the new
         ' count.
-        JUNCTION.CheckOptimizationOnTab(TAB_Sizing, GetOption(FRM_Sizing) - 1, GetOption(FRM_Sizing), LST_Constraints.SelectedItems.Count)
+        JUNCTION.CheckOptimizationOnTab(TAB_Sizing, GetOption(FRM_Sizing) - 1, GetOption(FRM_Sizing), LST_Constraints.CheckedItems.Count)
     End Sub
     Private Sub BTN_SelectConstraint_Invert_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BTN_SelectConstraint_Invert.Click
         CommonControls.ListSelect(SelectionObjectEnum.Invert, LST_Constraints, True)
-        JUNCTION.CheckOptimizationOnTab(TAB_Sizing, GetOption(FRM_Sizing) - 1, GetOption(FRM_Sizing), LST_Constraints.SelectedItems.Count)
+        JUNCTION.CheckOptimizationOnTab(TAB_Sizing, GetOption(FRM_Sizing) - 1, GetOption(FRM_Sizing), LST_Constraints.CheckedItems.Count)
     End Sub
     Private Sub BTN_SelectConstraint_None_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BTN_SelectConstraint_None.Click
         CommonControls.ListSelect(SelectionObjectEnum.NoneSelection, LST_Constraints, True)
-        JUNCTION.CheckOptimizationOnTab(TAB_Sizing, GetOption(FRM_Sizing) - 1, GetOption(FRM_Sizing), LST_Constraints.SelectedItems.Count)
+        JUNCTION.CheckOptimizationOnTab(TAB_Sizing, GetOption(FRM_Sizing) - 1, GetOption(FRM_Sizing), LST_Constraints.CheckedItems.Count)
     End Sub
     Private Sub TAB_TransientData_ClosingTransient_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles TAB_TransientData_ClosingTransient.Click
         ' Only the panel of the selected transient tab is enabled, so only that curve's grid and

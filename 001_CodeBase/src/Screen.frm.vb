@@ -186,17 +186,17 @@ ErrHandler:
 		Call ListSelect(-1, LST_Constraints, True)
         ' The sizing tab is re-evaluated after each selection change so it reflects the new count
         ' of selected constraints.
-        Call CheckOptimizationOnTab(TAB_Sizing, CInt(GetOption(FRM_Optimize)) - 1, GetOption(FRM_Optimize), LST_Constraints.SelectedItems.Count)
+        Call CheckOptimizationOnTab(TAB_Sizing, CInt(GetOption(FRM_Optimize)) - 1, GetOption(FRM_Optimize), LST_Constraints.CheckedItems.Count)
     End Sub
 	
 	Private Sub BTN_SelectConstraint_Invert_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BTN_SelectConstraint_Invert.Click
 		Call ListSelect(1, LST_Constraints, True)
-		Call CheckOptimizationOnTab(TAB_Sizing, CInt(GetOption(FRM_Optimize)) - 1, GetOption(FRM_Optimize), LST_Constraints.SelectedItems.Count)
+		Call CheckOptimizationOnTab(TAB_Sizing, CInt(GetOption(FRM_Optimize)) - 1, GetOption(FRM_Optimize), LST_Constraints.CheckedItems.Count)
 	End Sub
 	
 	Private Sub BTN_SelectConstraint_None_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BTN_SelectConstraint_None.Click
 		Call ListSelect(0, LST_Constraints, True)
-		Call CheckOptimizationOnTab(TAB_Sizing, CInt(GetOption(FRM_Optimize)) - 1, GetOption(FRM_Optimize), LST_Constraints.SelectedItems.Count)
+		Call CheckOptimizationOnTab(TAB_Sizing, CInt(GetOption(FRM_Optimize)) - 1, GetOption(FRM_Optimize), LST_Constraints.CheckedItems.Count)
 	End Sub
 	
 	Private Sub LBL_ConnectedPipe_Downstream_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles LBL_ConnectedPipe_Downstream.DoubleClick
@@ -225,7 +225,7 @@ ErrHandler:
 			LST_CostsInfo.Enabled = False
 			BTN_SetJctCost.Enabled = False
 		End If
-        Call CheckOptimizationOnTab(TAB_Sizing, GetOption(FRM_Optimize) - 1, GetOption(FRM_Optimize), LST_Constraints.SelectedItems.Count)
+        Call CheckOptimizationOnTab(TAB_Sizing, GetOption(FRM_Optimize) - 1, GetOption(FRM_Optimize), LST_Constraints.CheckedItems.Count)
     End Sub
 	
 	Private Sub OPT_IncludeCost_CostReportOnly_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles OPT_IncludeCost_CostReportOnly.CheckedChanged
@@ -238,7 +238,7 @@ ErrHandler:
 			LST_CostsInfo.Enabled = False
 			BTN_SetJctCost.Enabled = False
 		End If
-        Call CheckOptimizationOnTab(TAB_Sizing, GetOption(FRM_Optimize) - 1, GetOption(FRM_Optimize), LST_Constraints.SelectedItems.Count)
+        Call CheckOptimizationOnTab(TAB_Sizing, GetOption(FRM_Optimize) - 1, GetOption(FRM_Optimize), LST_Constraints.CheckedItems.Count)
     End Sub
 	
 	''' <summary>
@@ -248,7 +248,7 @@ ErrHandler:
 		LBL_CostDBDesc.Enabled = False
 		LST_CostsInfo.Enabled = False
 		BTN_SetJctCost.Enabled = False
-		Call CheckOptimizationOnTab(TAB_Sizing, GetOption(FRM_Optimize) - 1, GetOption(FRM_Optimize), LST_Constraints.SelectedItems.Count)
+		Call CheckOptimizationOnTab(TAB_Sizing, GetOption(FRM_Optimize) - 1, GetOption(FRM_Optimize), LST_Constraints.CheckedItems.Count)
 	End Sub
 	
 	Private Sub OPT_InitialPressure_Head_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles OPT_InitialPressure_Head.CheckedChanged

@@ -246,7 +246,7 @@ Partial Friend Class ScreenForm
     End Sub
     Private Sub LST_Constraints_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles LST_Constraints.SelectedIndexChanged
         'UPGRADE_WARNING: Couldn't resolve default property of object CheckOptimizationOnTab(). Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-        CheckOptimizationOnTab(TAB_Sizing, GetOption(FRM_Optimize, -1) - 1, GetOption(FRM_Optimize, -1), LST_Constraints.SelectedItems.Count)
+        CheckOptimizationOnTab(TAB_Sizing, GetOption(FRM_Optimize, -1) - 1, GetOption(FRM_Optimize, -1), LST_Constraints.CheckedItems.Count)
     End Sub
     ''' <summary>
     ''' Control data is transferred first so the status list reflects unsaved edits.

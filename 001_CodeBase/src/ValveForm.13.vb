@@ -211,7 +211,7 @@ ErrHand:
         mEditGrid.Show(Sender, 0, Sender.Height)
     End Sub
 	Private Sub LST_Constraints_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles LST_Constraints.SelectedIndexChanged
-		Call CheckOptimizationOnTab(TAB_Sizing, GetOption(FRM_Sizing) - 1, GetOption(FRM_Sizing), LST_Constraints.SelectedItems.Count)
+		Call CheckOptimizationOnTab(TAB_Sizing, GetOption(FRM_Sizing) - 1, GetOption(FRM_Sizing), LST_Constraints.CheckedItems.Count)
 	End Sub
     Private Sub GRD_LossMultiplier_AfterEdit(ByVal eventSender As System.Object, ByVal eventArgs As C1.Win.C1FlexGrid.RowColEventArgs) Handles GRD_LossMultiplier.AfterEdit
 		RowOnFocus = 0	

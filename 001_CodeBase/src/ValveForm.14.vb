@@ -270,15 +270,15 @@ Friend Partial Class ValveForm
     ''' </summary>
     Private Sub BTN_SelectConstraint_All_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTN_SelectConstraint_All.Click
         CommonControls.ListSelect(-1, LST_Constraints, True)
-        CheckOptimizationOnTab(Me.TAB_Sizing, GetOption(Me.FRM_Sizing, -1) - 1, GetOption(Me.FRM_Sizing, -1), Me.LST_Constraints.SelectedItems.Count)
+        CheckOptimizationOnTab(Me.TAB_Sizing, GetOption(Me.FRM_Sizing, -1) - 1, GetOption(Me.FRM_Sizing, -1), Me.LST_Constraints.CheckedItems.Count)
     End Sub
     Private Sub BTN_SelectConstraint_Invert_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTN_SelectConstraint_Invert.Click
         CommonControls.ListSelect(1, LST_Constraints, True)
-        CheckOptimizationOnTab(Me.TAB_Sizing, GetOption(Me.FRM_Sizing, -1) - 1, GetOption(Me.FRM_Sizing, -1), Me.LST_Constraints.SelectedItems.Count)
+        CheckOptimizationOnTab(Me.TAB_Sizing, GetOption(Me.FRM_Sizing, -1) - 1, GetOption(Me.FRM_Sizing, -1), Me.LST_Constraints.CheckedItems.Count)
     End Sub
     Private Sub BTN_SelectConstraint_None_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTN_SelectConstraint_None.Click
         CommonControls.ListSelect(0, LST_Constraints, True)
-        CheckOptimizationOnTab(Me.TAB_Sizing, GetOption(Me.FRM_Sizing, -1) - 1, GetOption(Me.FRM_Sizing, -1), Me.LST_Constraints.SelectedItems.Count)
+        CheckOptimizationOnTab(Me.TAB_Sizing, GetOption(Me.FRM_Sizing, -1) - 1, GetOption(Me.FRM_Sizing, -1), Me.LST_Constraints.CheckedItems.Count)
     End Sub
 #End Region
 

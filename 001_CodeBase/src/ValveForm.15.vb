@@ -452,7 +452,7 @@ EventExit:
         End If
         ' The sizing tab is rechecked after every cost option change, from the selected sizing
         ' option and the number of chosen constraints.
-        CheckOptimizationOnTab(TAB_Sizing, CommonControls.GetOption(FRM_Sizing, -1) - 1, CommonControls.GetOption(FRM_Sizing, -1), LST_Constraints.SelectedItems.Count)
+        CheckOptimizationOnTab(TAB_Sizing, CommonControls.GetOption(FRM_Sizing, -1) - 1, CommonControls.GetOption(FRM_Sizing, -1), LST_Constraints.CheckedItems.Count)
     End Sub
 
     Private Sub OPT_IncludeCost_CostReportOnly_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles OPT_IncludeCost_CostReportOnly.CheckedChanged
@@ -466,7 +466,7 @@ EventExit:
             LST_CostsInfo.Enabled = False
             BTN_SetJctCost.Enabled = False
         End If
-        CheckOptimizationOnTab(TAB_Sizing, CommonControls.GetOption(FRM_Sizing, -1) - 1, CommonControls.GetOption(FRM_Sizing, -1), LST_Constraints.SelectedItems.Count)
+        CheckOptimizationOnTab(TAB_Sizing, CommonControls.GetOption(FRM_Sizing, -1) - 1, CommonControls.GetOption(FRM_Sizing, -1), LST_Constraints.CheckedItems.Count)
     End Sub
 
     Private Sub OPT_IncludeCost_DoNotInclude_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles OPT_IncludeCost_DoNotInclude.CheckedChanged
@@ -474,7 +474,7 @@ EventExit:
         LBL_CostDBDesc.Enabled = False
         LST_CostsInfo.Enabled = False
         BTN_SetJctCost.Enabled = False
-        CheckOptimizationOnTab(TAB_Sizing, CommonControls.GetOption(FRM_Sizing, -1) - 1, CommonControls.GetOption(FRM_Sizing, -1), LST_Constraints.SelectedItems.Count)
+        CheckOptimizationOnTab(TAB_Sizing, CommonControls.GetOption(FRM_Sizing, -1) - 1, CommonControls.GetOption(FRM_Sizing, -1), LST_Constraints.CheckedItems.Count)
     End Sub
 
     ''' <summary>
