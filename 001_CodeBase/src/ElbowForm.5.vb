@@ -236,7 +236,7 @@ TXT_Error:
 				
 			Case 4
 				'Can't modify this input field in the 3-K type.
-				If KeyCode = System.Windows.Forms.Keys.Delete Or KeyCode = System.Windows.Forms.Keys.Insert Then
+				If (KeyCode = System.Windows.Forms.Keys.Delete Or KeyCode = System.Windows.Forms.Keys.Insert) And CMB_AltLossSelections.AFTListSelectedValue <> 16 Then
 					
 					'Don't let user go into the custom input field
 					' if the bend selected is a standard bend.
@@ -251,7 +251,7 @@ TXT_Error:
 				
 			Case 5
 				'Can't modify this input field in the Equivalent length type.
-				If KeyCode = System.Windows.Forms.Keys.Delete Or KeyCode = System.Windows.Forms.Keys.Insert Then
+				If (KeyCode = System.Windows.Forms.Keys.Delete Or KeyCode = System.Windows.Forms.Keys.Insert) And CMB_AltLossSelections.AFTListSelectedValue <> 3 Then
 					
 					'Don't let user go into the custom input field
 					' if the bend selected is a standard bend.
@@ -268,6 +268,8 @@ TXT_Error:
 				
 				
 		End Select 
+		
+		If KeyCode = 0 Then eventArgs.Handled = True
 		
 	End Sub
 	
@@ -376,7 +378,7 @@ TXT_Error:
 			Case 3
 				
 			Case 4
-				If KeyCode = System.Windows.Forms.Keys.Delete Or KeyCode = System.Windows.Forms.Keys.Insert Then
+				If (KeyCode = System.Windows.Forms.Keys.Delete Or KeyCode = System.Windows.Forms.Keys.Insert) And CMB_AltLossSelections.AFTListSelectedValue <> 16 Then
 					
 					'Don't let user go into the custom input field
 					' if the bend selected is a standard bend.
@@ -396,6 +398,8 @@ TXT_Error:
 				
 				
 		End Select 
+		
+		If KeyCode = 0 Then e.Handled = True
 		
 	End Sub
 	Private Sub TXT_Loss2_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TXT_Loss2.KeyPress
@@ -494,7 +498,7 @@ TXT_Error:
 				
 			Case 4
 				'Can't modify this input field in the 3-K type.
-				If KeyCode = System.Windows.Forms.Keys.Delete Or KeyCode = System.Windows.Forms.Keys.Insert Then
+				If (KeyCode = System.Windows.Forms.Keys.Delete Or KeyCode = System.Windows.Forms.Keys.Insert) And CMB_AltLossSelections.AFTListSelectedValue <> 16 Then
 					
 					'Don't let user go into the custom input field
 					' if the bend selected is a standard bend.
@@ -509,7 +513,7 @@ TXT_Error:
 				
 			Case 5
 				'Can't modify this input field in the Equivalent length type.
-				If KeyCode = System.Windows.Forms.Keys.Delete Or KeyCode = System.Windows.Forms.Keys.Insert Then
+				If (KeyCode = System.Windows.Forms.Keys.Delete Or KeyCode = System.Windows.Forms.Keys.Insert) And CMB_AltLossSelections.AFTListSelectedValue <> 3 Then
 					
 					'Don't let user go into the custom input field
 					' if the bend selected is a standard bend.
@@ -525,6 +529,8 @@ TXT_Error:
 				
 				
 		End Select 
+		
+		If KeyCode = 0 Then e.Handled = True
 		
 	End Sub
 	
