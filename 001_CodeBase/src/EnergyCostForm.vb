@@ -189,10 +189,12 @@ Friend Class EnergyCostForm
         If EXE_Mode Then On Error Resume Next
         Dim ItemNum As Integer
         Dim ItemRow As Integer
+        Dim WasSaved As Boolean = CostDBSaved
+        Dim WasChanged As Boolean = DataChangedFlag
 
         ' Rows are created through the new-item handler so that they get the same default cell
         ' data and optional-cell colours as hand-made rows. Each call also clears CostDBSaved and
-        ' sets DataChangedFlag.
+        ' sets DataChangedFlag. Both are restored after the loop.
         For ItemNum = 1 To CostDB.NumberOfCostItems
             'Call New Cost Sub to create a new row
             Call BTN_NewCostItem_Click(BTN_NewCostItem, New System.EventArgs())
@@ -228,6 +230,8 @@ Friend Class EnergyCostForm
 
             End With
         Next ItemNum
+        CostDBSaved = WasSaved
+        DataChangedFlag = WasChanged
         'automatically adjust positions of the columns
         GRD_EnergyCosts.AutoSizeCols(20)
     End Sub
@@ -529,6 +533,7 @@ Friend Class EnergyCostForm
                 If response = MsgBoxResult.Yes Then
                     ' Keeps only the header row.
                     .Rows = 1
+                    CostDBSaved = False
                 End If
             End If
         End With
@@ -544,6 +549,7 @@ Friend Class EnergyCostForm
                 response = MsgBox(msg, MsgBoxStyle.Question Or MsgBoxStyle.YesNo Or MsgBoxStyle.DefaultButton2, AFTAppName)
                 If response = MsgBoxResult.Yes Then
                     .RemoveItem(.Row)
+                    CostDBSaved = False
                 End If
             Else
                 msg = "No row is selected for deletion."
@@ -579,6 +585,7 @@ Friend Class EnergyCostForm
         If Index <> vbYes Then Exit Sub
         'delete table
         Call CostDB.DeleteScaleTable(, SelectedTable)
+        CostDBSaved = False
 
         'change elements in Cost Items
         LVW_ScaleTables.Items.Remove(LVW_ScaleTables.SelectedItems(0))
@@ -601,6 +608,7 @@ Friend Class EnergyCostForm
             With LVW_ScaleTables
                 .Items.Item(0).Selected = True
             End With
+            Call LVW_ScaleTables_Click(LVW_ScaleTables, New System.EventArgs())
         End If
 
         'Change corresponding elements in the grid to none
@@ -682,11 +690,14 @@ Friend Class EnergyCostForm
         Select Case e.ClickedItem.Name
             Case mPaste.Name
                 SpecWindowPasteMultipliers(GRD_ScaleTable)
+                ScaleTableGridChanged = True
             ' Clearing rebuilds the empty grid layout for the selected table.
             Case mClear.Name
                 Call SetupScaleTable()
+                ScaleTableGridChanged = True
             Case mImport.Name
                 SpecWindowImportMultipliers(GRD_ScaleTable)
+                ScaleTableGridChanged = True
             Case mCopy.Name
                 SpecWindowCopyMultipliers(GRD_ScaleTable)
                 GRD_ScaleTable.Col = 0
@@ -694,6 +705,7 @@ Friend Class EnergyCostForm
         End Select
 
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+        Cursor = Cursors.Default
     End Sub
 
 
@@ -733,6 +745,7 @@ Friend Class EnergyCostForm
         TXT_Description.Text = ""
         Call EnableTextBox(TXT_Description, True)
         TXT_Notes.Text = ""
+        TXT_Association.Text = ""
 
         'assign monetary units combo
         NullValue = Change_ComboBox_ListIndex(CMB_MonetaryUnit, ParameterData.PreferredUnits(cPreferredUnitEnum.PREFMoney))
@@ -850,6 +863,11 @@ Friend Class EnergyCostForm
             MsgBox("Invalid name. Please enter a different name.", MsgBoxStyle.Exclamation, AFTAppName)
             Exit Sub
         End If
+        Dim ExistingIndex As Integer = CostDB.GetScaleTableIndex(, NewTableName)
+        If ExistingIndex > 0 And ExistingIndex <> CostDB.GetScaleTableIndex(, SelectedTable) Then
+            MsgBox("That name already exists. Please enter a different name.", MsgBoxStyle.Exclamation, AFTAppName)
+            Exit Sub
+        End If
 
         ' The table is renamed in CostDB, in the list item and in the cost grid, so that the saved
         ' cost items keep pointing at it.
@@ -858,6 +876,7 @@ Friend Class EnergyCostForm
 
         'change corresponding in grid
         Call ReplaceTextInGrid(GRD_EnergyCosts, SelectedTable, NewTableName)
+        CostDBSaved = False
 
     End Sub
     Private Sub SetupGridsAndTables()
