@@ -11,6 +11,7 @@ Friend Class EventPanel_UC
         ' rather than to the event database tables.  Note that the database tables
         ' are read-only here, even with EventRegister logged on.
         frm.ShowDialog()
+        frm.Dispose()
         ' ShowDialog blocks until the manager closes, so this reload sees its edits; it runs
         ' whatever the dialog result, Cancel included.
         LoadEvents()
