@@ -38,19 +38,23 @@ Public Class ExcelExport
                         Catch ex As Exception
                             MsgBox(ex.Message)
                             ' If the old file cannot be deleted, stop rather than write into it.
+                            cmdlg.CheckFileExists = True
                             Exit Sub
                         End Try
                     Case Windows.Forms.DialogResult.No
                     Case Windows.Forms.DialogResult.Cancel
+                        cmdlg.CheckFileExists = True
                         Exit Sub
                 End Select
             End If
             Try
                 ' Only the direct children of each tab are exported, one sheet per grid or list;
                 ' the tab itself writes no sheet.
-                For Each item As ExportControl In ExpControls
+                For Each tabNode As TreeNode In TreeView1.Nodes
                     'Exports each <TAB> to the Excel file, one worksheet per child
-                    For Each child As ExportControl In item.Children
+                    For Each childNode As TreeNode In tabNode.Nodes
+                        If Not tabNode.Checked OrElse Not childNode.Checked Then Continue For
+                        Dim child As ExportControl = CType(childNode.Tag, ExportControl)
                         If TypeOf (child.CTRL) Is C1FlexGridClassic Then
                             Dim grid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic = CType(child.CTRL, Classic.C1FlexGridClassic)
                             ' Names keep "&&" so a literal ampersand shows in control text; the
@@ -68,11 +72,11 @@ Public Class ExcelExport
                         End If
                     Next
                 Next
+                ShowStatus("Export Complete")
             Catch ex As Exception
                 MsgBox(ex.Message)
             End Try
         End If
-        ShowStatus("Export Complete")
 
         With cmdlg
             .CheckFileExists = True
