@@ -154,6 +154,7 @@ Friend Class ExcelExportForm
             Return False
         End Try
 
+        Try
         'Start on the first sheet
         xlSheet = xlBook.Worksheets(1)
         ' Excel cells are 1-based.
@@ -212,6 +213,15 @@ Friend Class ExcelExportForm
         End If
         xlBook.Close(SaveChanges:=True)
         ExcelApp.Quit()
+        Catch
+            'Cleanup
+            Try
+                xlBook.Close(SaveChanges:=False)
+            Finally
+                ExcelApp.Quit()
+            End Try
+            Throw
+        End Try
 
         MsgBox("Cost data has been exported to '" & FilePath & "'", vbInformation, AFTAppName)
         Return True
@@ -269,6 +279,7 @@ Friend Class ExcelExportForm
             ' column.
             GRD_DisplayOrder.ColWidth(Col) = MaxLen + 8
         Next
+        G.Dispose()
 
     End Sub
 
