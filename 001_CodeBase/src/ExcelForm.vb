@@ -316,6 +316,7 @@ Friend Class ExcelForm
                         Dim width As Integer = CInt(g.MeasureString(o, CMB_ComponentEditor.Font).Width) ' get the length of the string in pixels
                         If CMB_ComponentEditor.DropDownWidth < width Then CMB_ComponentEditor.DropDownWidth = width ' expand if nesc.
                     Next
+                    g.Dispose()
                 End If
             End If
         End With
@@ -587,9 +588,11 @@ Friend Class ExcelForm
 
         End If
 
-        For Each ObjTypeStr As String In ObjectTypeDisplay.Values
-            BuildComboListComponentObjs = BuildComboListComponentObjs & ObjTypeStr & "|"
-        Next ObjTypeStr
+        ' Summary types whose object list is currently empty are not offered.
+        For Each ObjTypeEntry As KeyValuePair(Of ObjTypeEnum, String) In ObjectTypeDisplay
+            If ObjTypeEntry.Key <= ObjTypeEnum.PumpSummary AndAlso ObjLists.Item(ObjTypeEntry.Key).Count = 0 Then Continue For
+            BuildComboListComponentObjs = BuildComboListComponentObjs & ObjTypeEntry.Value & "|"
+        Next ObjTypeEntry
 
         ' Pipe and Junction are always added, so the string is never empty when the trailing "|"
         ' is cut.
@@ -602,6 +605,9 @@ Friend Class ExcelForm
         Dim ObjType As Integer
 
         Dim SheetName As String
+        ' Pipes are the default; a model without pipes starts the link on a junction instead.
+        ObjType = If(ObjLists.Item(-1).Count > 0, -1, -2)
+        If ObjLists.Item(ObjType).Count = 0 Then Exit Sub
         With GRD_ExportObjs
             .Rows = .Rows + 1
             Dim row As Integer = .Rows - 1
@@ -614,17 +620,17 @@ Friend Class ExcelForm
             .Cell(CellPropertySettings.flexcpData, row, 1, row, 1) = CStr(0)
             .Cell(CellPropertySettings.flexcpPictureAlignment, row, 1, row, 1) = PictureAlignmentSettings.flexPicAlignCenterCenter
 
-            'Default the output object to a pipe
+            'Default the output object to a pipe, or to a junction when there are no pipes
 
-            .TextMatrix(row, grdExportObjsColEnum.grdExportObjsColObjType) = "Pipe"
-            .Cell(CellPropertySettings.flexcpData, row, grdExportObjsColEnum.grdExportObjsColObjType, row, grdExportObjsColEnum.grdExportObjsColObjType) = -1
+            .TextMatrix(row, grdExportObjsColEnum.grdExportObjsColObjType) = ObjectTypeDisplay.Item(ObjType)
+            .Cell(CellPropertySettings.flexcpData, row, grdExportObjsColEnum.grdExportObjsColObjType, row, grdExportObjsColEnum.grdExportObjsColObjType) = ObjType
 
-            'Default object to first pipe
-            .TextMatrix(row, grdExportObjsColEnum.grdExportObjsColObjTag) = ObjLists.Item(-1).Values(0)
-            .Cell(CellPropertySettings.flexcpData, row, grdExportObjsColEnum.grdExportObjsColObjTag, row, grdExportObjsColEnum.grdExportObjsColObjTag) = ObjLists.Item(-1).Keys(0)
+            'Default object to first object of that type
+            .TextMatrix(row, grdExportObjsColEnum.grdExportObjsColObjTag) = ObjLists.Item(ObjType).Values(0)
+            .Cell(CellPropertySettings.flexcpData, row, grdExportObjsColEnum.grdExportObjsColObjTag, row, grdExportObjsColEnum.grdExportObjsColObjTag) = ObjLists.Item(ObjType).Keys(0)
 
-            .TextMatrix(row, grdExportObjsColEnum.grdExportObjsColObjParameter) = ParameterLists.Item(-1).Keys(0)
-            .Cell(CellPropertySettings.flexcpData, row, grdExportObjsColEnum.grdExportObjsColObjParameter, row, grdExportObjsColEnum.grdExportObjsColObjParameter) = ParameterLists.Item(-1).Values(0)
+            .TextMatrix(row, grdExportObjsColEnum.grdExportObjsColObjParameter) = ParameterLists.Item(ObjType).Keys(0)
+            .Cell(CellPropertySettings.flexcpData, row, grdExportObjsColEnum.grdExportObjsColObjParameter, row, grdExportObjsColEnum.grdExportObjsColObjParameter) = ParameterLists.Item(ObjType).Values(0)
 
 
             'get Value of previous ROW Excel Sheet column (if exists)
@@ -840,9 +846,13 @@ Friend Class ExcelForm
             GRD_ExportObjs.Cell(CellPropertySettings.flexcpText, GRD_ExportObjs.Rows - 1, grdExportObjsColEnum.grdExportObjsColObjType) = ObjectTypeDisplay.Item(export.ObjType)
             GRD_ExportObjs.Cell(CellPropertySettings.flexcpData, GRD_ExportObjs.Rows - 1, grdExportObjsColEnum.grdExportObjsColObjType) = export.ObjType
 
-            ' A saved tag that is no longer in ObjLists, such as a deleted object, throws
-            ' KeyNotFoundException here.
-            GRD_ExportObjs.Cell(CellPropertySettings.flexcpText, GRD_ExportObjs.Rows - 1, grdExportObjsColEnum.grdExportObjsColObjTag) = ObjLists.Item(export.ObjType).Item(export.ObjTag)
+            ' A saved tag that is no longer in ObjLists, such as a deleted object, shows its
+            ' number marked "(*)".
+            Dim TagText As String = Nothing
+            If Not ObjLists.Item(export.ObjType).TryGetValue(export.ObjTag, TagText) Then
+                TagText = If(export.ObjType = ObjTypeEnum.Pipe, "P", "J") & ToSTR(export.ObjTag) & Space(3) & "(*)"
+            End If
+            GRD_ExportObjs.Cell(CellPropertySettings.flexcpText, GRD_ExportObjs.Rows - 1, grdExportObjsColEnum.grdExportObjsColObjTag) = TagText
             GRD_ExportObjs.Cell(CellPropertySettings.flexcpData, GRD_ExportObjs.Rows - 1, grdExportObjsColEnum.grdExportObjsColObjTag) = export.ObjTag
 
             GRD_ExportObjs.Cell(CellPropertySettings.flexcpText, GRD_ExportObjs.Rows - 1, grdExportObjsColEnum.grdExportObjsColObjParameter) = GetParameterName(export.ObjType, export.ObjParameter)
