@@ -493,9 +493,9 @@ Module FLUID
         If GeneralDebugFlag = gendebugEnum.gendebugCPLoad Then WriteDebugLineToFile("Opening CPFluidInfoFilename = " & CPFluidInfoFilename, 0, "", 1, 0, False)
         chempakfiledataFileN = FreeFile()
         ' The record length of 40 must match the byte arrays sized above (0 to 39).
-        FileOpen(chempakfiledataFileN, CPFluidInfoFilename, OpenMode.Random, , , 40)
+        If System.IO.File.Exists(CPFluidInfoFilename) Then FileOpen(chempakfiledataFileN, CPFluidInfoFilename, OpenMode.Random, , , 40)
 
-        If Err.Number > 0 Then
+        If Not System.IO.File.Exists(CPFluidInfoFilename) Then
 
             chempakLoadMessage = "Cannot find Chempak data file " & CPFluidInfoFilename & ". Chempak fluids cannot be loaded."
             MsgBox(chempakLoadMessage, MsgBoxStyle.Exclamation, AFTAppName)
@@ -507,7 +507,13 @@ Module FLUID
             If GeneralDebugFlag = gendebugEnum.gendebugCPLoad Then WriteDebugLineToFile("Opening CPConstantsFilename = " & CPConstantsFilename, 0, "", 1, 0, False)
             chempakconstantsFileN = FreeFile()
             ' The record length of 2 matches the Short flag read from this file.
-            FileOpen(chempakconstantsFileN, CPConstantsFilename, OpenMode.Random, , , 2)
+            Try
+                FileOpen(chempakconstantsFileN, CPConstantsFilename, OpenMode.Random, , , 2)
+            Catch ex As Exception
+                FileClose(chempakfiledataFileN)
+                Cursor.Current = System.Windows.Forms.Cursors.Default
+                Throw
+            End Try
             ' The fluid count is that of the data: six 2-byte records a fluid in CP0. ReDim gives
             ' indices 0 to the count, and slot 0 is never filled.
             NumChempakFluids = CInt(LOF(chempakconstantsFileN) \ 12)
@@ -790,7 +796,7 @@ Module FLUID
                     Case FLUIDOBJ_ENTHALPY
                         GetFluidPropertyText = "Enthalpy"
                     Case FLUIDOBJ_TEMP_SHIFT_MODULUS
-                        GetFluidPropertyText = "Density"
+                        GetFluidPropertyText = "Temperature Shift Modulus"
                 End Select
             Case True
                 Select Case propIndex

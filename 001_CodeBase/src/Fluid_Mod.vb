@@ -568,9 +568,9 @@ Module Fluid_Mod
         FluidIR = FreeFile()
         ' Record length 40 matches the 40-element byte arrays, so each FileGet below fills one
         ' array from one whole record.
-        FileOpen(FluidIR, CPFluidInfoFilename, OpenMode.Random, OpenAccess.Default, OpenShare.Default, 40)
+        If System.IO.File.Exists(CPFluidInfoFilename) Then FileOpen(FluidIR, CPFluidInfoFilename, OpenMode.Random, OpenAccess.Default, OpenShare.Default, 40)
 
-        If Err.Number > 0 Then
+        If Not System.IO.File.Exists(CPFluidInfoFilename) Then
             ShowMessage("Cannot find Chempak data file " & CPFluidInfoFilename & ". Chempak fluids cannot be loaded.", 0, MsgBoxStyle.Critical)
             NumChempakFluids = 0 'Reset to zero because there are actually no fluids in the array
 
