@@ -582,11 +582,19 @@ Module Fluid_Mod
         'and then open the constants file.
         IR = FreeFile()
         ' Record length 2 matches the Short valid flag read from this file.
-        FileOpen(IR, CPConstantsFilename, OpenMode.Random, OpenAccess.Default, OpenShare.Default, 2)
+        Try
+            FileOpen(IR, CPConstantsFilename, OpenMode.Random, OpenAccess.Default, OpenShare.Default, 2)
+        Catch
+            FileClose(FluidIR)
+            Cursor.Current = Cursors.Default
+            Throw
+        End Try
 
         If Err.Number > 0 Then
             ShowMessage("Cannot find Chempak data file " & CPConstantsFilename & ". Chempak fluids cannot be loaded.", 0, MsgBoxStyle.Critical)
             NumChempakFluids = 0 'Reset to zero because there are actually no fluids in the array
+            FileClose(FluidIR)
+            Cursor.Current = Cursors.Default
 
             Exit Sub
         End If
