@@ -394,6 +394,7 @@ Partial Friend Class Output_Form
                         Dim PumpDialogObject As ResultsDiagram_Form = New ResultsDiagram_Form
                         PumpDialogObject.SetupPumpData(JctIndex, Row)
                         PumpDialogObject.ShowDialog(FORMOutput)
+                        PumpDialogObject.Dispose()
                     Case Else
                 End Select
 
@@ -453,6 +454,7 @@ Partial Friend Class Output_Form
                     ' the modal dialog opens.
                     .Row = 0
                     UnitsForm.ShowDialog(Me)
+                    UnitsForm.Dispose()
 
                 End If
             End If

@@ -43,6 +43,7 @@ Partial Friend Class OutputForm
 						ResultsDiagramForm = New ResultsDiagramForm
 						Call ResultsDiagramForm.SetupPumpData(JctNum, GridRow)
 						Call ResultsDiagramForm.ShowDialog(FORMOutput)
+						ResultsDiagramForm.Dispose()
 				End Select
 			ElseIf (.MouseDownRow = 0) And (.MouseDownCol = 0) Then
 				If .GridCollapsed = True Then
@@ -87,6 +88,7 @@ Partial Friend Class OutputForm
 				.Row = 0
 				
 				Call NewChangeForm.ShowDialog(Me)
+				NewChangeForm.Dispose()
 				
 			End If
 		End With
@@ -249,6 +251,7 @@ Partial Friend Class OutputForm
 						ResultsDiagramForm = New ResultsDiagramForm
 						Call ResultsDiagramForm.SetupPumpData(JctNum, GridRow)
 						Call ResultsDiagramForm.ShowDialog(FORMOutput)
+						ResultsDiagramForm.Dispose()
 						Exit Sub
 				End Select
 			End If

@@ -520,6 +520,7 @@ Partial Friend Class OutputForm
                             PumpData = New ResultsDiagramForm
                             PumpData.SetupPumpData(PumpNumInt, MouseDownRow)
                             PumpData.ShowDialog(FORMOutput)
+                            PumpData.Dispose()
                         End If
 
                     End With
