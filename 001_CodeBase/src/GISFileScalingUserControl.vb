@@ -226,7 +226,16 @@ Friend Class GISFileScalingUserControl
 
 		' Lengths are scaled before the units are stored. ClearComponents then turns off the
 		' handlers before the lists are reset.
-		_EGISWrapper.ScalePipeLengths(CDbl(TXTBoxUserGridPoints.Text), CDbl(TXTBoxUserScale.Text))
+		Dim GridPoints As Double
+		Dim UserScale As Double
+		Try
+			GridPoints = CDbl(TXTBoxUserGridPoints.Text)
+			UserScale = CDbl(TXTBoxUserScale.Text)
+		Catch ex As Exception
+			ShowMessage("You must enter a valid number.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me)
+			Exit Sub
+		End Try
+		_EGISWrapper.ScalePipeLengths(GridPoints, UserScale)
 
 		_EGISWrapper.SelectedUnits = RENVEVIAComboBoxSelectedUnits.SelectedItem.ToString
 
