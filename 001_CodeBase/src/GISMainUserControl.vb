@@ -126,8 +126,8 @@ Friend Class GISMainUserControl
     End Sub
 
     ''' <summary>
-    ''' ClearComponents disables the button but leaves both flags True, so after a reset one further
-    ''' load enables Commit again.
+    ''' ClearComponents disables the button and resets both flags, so after a reset both files must
+    ''' be loaded again before Commit is enabled.
     ''' </summary>
     Private Sub ReadyToScale()
         'IF _PipesLoaded = TRUE And _JunctionsLoaded = TRUE
@@ -138,10 +138,19 @@ Friend Class GISMainUserControl
     End Sub
 
     ''' <summary>
-    ''' SelectedItem.ToString throws when no unit is chosen, and CDbl throws on blank or non-numeric
-    ''' grid point or scale text, parsed with the current culture.
+    ''' Nothing is committed unless a unit is chosen in both controls and the grid point and scale
+    ''' texts are numeric; CDbl parses them with the current culture.
     ''' </summary>
     Private Sub CommitScalingButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CommitScalingButton.Click
+        If GisFileScalingUserControlPipes.RENVEVIAComboBoxSelectedUnits.SelectedItem Is Nothing OrElse GisFileScalingUserControlJunctions.RENVEVIAComboBoxSelectedUnits.SelectedItem Is Nothing Then
+            MsgBox("Select units for both files.")
+            Exit Sub
+        End If
+        If Not (IsNumeric(GisFileScalingUserControlPipes.TXTBoxUserGridPoints.Text) AndAlso IsNumeric(GisFileScalingUserControlPipes.TXTBoxUserScale.Text) AndAlso IsNumeric(GisFileScalingUserControlJunctions.TXTBoxUserGridPoints.Text) AndAlso IsNumeric(GisFileScalingUserControlJunctions.TXTBoxUserScale.Text)) Then
+            MsgBox("Enter numeric grid point and scale values for both files.")
+            Exit Sub
+        End If
+
         'SET SELECTED UNITS FROM EACH SCALING CONTROL
         _EGISWrapperPipes.SelectedUnits = GisFileScalingUserControlPipes.RENVEVIAComboBoxSelectedUnits.SelectedItem.ToString
         _EGISWrapperJunctions.SelectedUnits = GisFileScalingUserControlJunctions.RENVEVIAComboBoxSelectedUnits.SelectedItem.ToString
@@ -165,6 +174,8 @@ Friend Class GISMainUserControl
         LabelPipeFilePath.Text = "No file selected."
         LabelJunctionFilePath.Text = "No file selected."
         CommitScalingButton.Enabled = False
+        _PipesLoaded = False
+        _JunctionsLoaded = False
         GisFileScalingUserControlPipes.ClearComponents()
         GisFileScalingUserControlJunctions.ClearComponents()
     End Sub
