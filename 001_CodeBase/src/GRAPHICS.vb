@@ -593,10 +593,10 @@ Module GRAPHICS
             For JI = 1 To LI
                 XOverlay = .ChartGroups.Group0.ChartData.SeriesList(JI - 1).X.CopyDataOut
                 YOverlay = .ChartGroups.Group0.ChartData.SeriesList(JI - 1).Y.CopyDataOut
-                ' From here on KI holds the length of the last series, and the overlay copy and
-                ' the row loop below use that value.
-                KI = .ChartGroups.Group0.ChartData.SeriesList(JI - 1).Length
-                For II = 1 To KI
+                ' KI keeps the longest series length, and the overlay copy and the row loop
+                ' below use that value.
+                Dim SeriesPoints As Integer = .ChartGroups.Group0.ChartData.SeriesList(JI - 1).Length
+                For II = 1 To SeriesPoints
                     XOverlayData(JI, II) = XOverlay(II - 1)
                     YOverlayData(JI, II) = YOverlay(II - 1)
                 Next
@@ -609,7 +609,7 @@ Module GRAPHICS
                 YVal = .ChartGroups.Group1.ChartData.SeriesList(0).Y.CopyDataOut
                 LI += 1
                 'Put overlay data on xy pairs
-                For II = 1 To KI
+                For II = 1 To Math.Min(KI, XVal.Length)
                     XOverlayData(LI, II) = XVal(II - 1)
                     YOverlayData(LI, II) = YVal(II - 1)
                 Next
@@ -755,8 +755,8 @@ Module GRAPHICS
 
                     'Add Each Series Names to the list
                     StrNumSeries.Add(.Series(JI - 1).LegendText)
-                    KI = .Series(JI - 1).Points.Count
-                    For II = 1 To KI 'Loop thru Points in current series
+                    Dim SeriesPoints As Integer = .Series(JI - 1).Points.Count
+                    For II = 1 To SeriesPoints 'Loop thru Points in current series
                         XOverlayData(JI, II) = CType(.Series(JI - 1).Points(II - 1), DevExpress.XtraCharts.SeriesPoint).NumericalArgument
                         YOverlayData(JI, II) = (CType(.Series(JI - 1).Points(II - 1), DevExpress.XtraCharts.SeriesPoint).Values(0))
 
