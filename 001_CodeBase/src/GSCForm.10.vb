@@ -235,6 +235,7 @@ Partial Friend Class GSCForm
                             .DropDownWidth = TextWidth
                         End If
                     Next
+                    g.Dispose()
                 End If
             End With
         End If
