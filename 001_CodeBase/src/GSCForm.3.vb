@@ -478,10 +478,10 @@ ErrHandler:
             ' Default weight 1 matches the weight stored when weight factors are off.
             .TextMatrix(NewRow, 13) = CStr(1)
             If GetOption(Me._FRM_TabFolder_0, -1) = 2 Then
-                .Cell(CellPropertySettings.flexcpData, NewRow, 12, NewRow, 12) = "0"
+                .Cell(CellPropertySettings.flexcpData, NewRow, 13, NewRow, 13) = "0"
 
             Else
-                .Cell(CellPropertySettings.flexcpData, NewRow, 12, NewRow, 12) = "1"
+                .Cell(CellPropertySettings.flexcpData, NewRow, 13, NewRow, 13) = "1"
 
             End If
 
@@ -540,6 +540,7 @@ ErrHandler:
         End If
 
         Cursor.Current = Cursors.Default
+        Me.Cursor = Cursors.Default
         With BTN_OK
             If .Visible And .Enabled Then .Focus()
         End With
