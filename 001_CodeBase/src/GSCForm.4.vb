@@ -69,9 +69,9 @@ Partial Friend Class GSCForm
                 End Select
             End With
 			If JctIndex > 0 Then
-                globalToolTipShow(objtypesEnum.objtypeJct, JctObj(JctIndex).Number, GRD_Goals, PopUpConstants.popupSelectData, False)
+                globalToolTipShow(objtypesEnum.objtypeJct, JctObj(JctIndex).Number, GRD_Variables, PopUpConstants.popupSelectData, False)
 			ElseIf PipeIndex > 0 Then 
-                globalToolTipShow(objtypesEnum.objtypePipe, PipeObj(PipeIndex).Number, GRD_Goals, PopUpConstants.popupSelectData, False)
+                globalToolTipShow(objtypesEnum.objtypePipe, PipeObj(PipeIndex).Number, GRD_Variables, PopUpConstants.popupSelectData, False)
 			End If
 		End If
 	End Sub
@@ -198,7 +198,7 @@ Partial Friend Class GSCForm
 		TXT_MaxSubIterations.Tag = DOTCtrlEnum.DOTCtrlJTMAX
 		TXT_ConsecutiveSubIterations.Text = ToSTR(NearLong(GSCData.DOTCtrlData(DOTCtrlEnum.DOTCtrlITRMST).ParamVal, True))
 		TXT_ConsecutiveSubIterations.Tag = DOTCtrlEnum.DOTCtrlITRMST
-		TXT_ObjScaledValue.Text = ToSTR(NearLong(GSCData.DOTCtrlData(DOTCtrlEnum.DOTCtrlObjScaleValue).ParamVal, True))
+		TXT_ObjScaledValue.Text = ToSTR(GSCData.DOTCtrlData(DOTCtrlEnum.DOTCtrlObjScaleValue).ParamVal)
 		TXT_ObjScaledValue.Tag = DOTCtrlEnum.DOTCtrlObjScaleValue
 		TXT_DVScaledValue.Text = ToSTR(GSCData.DOTCtrlData(DOTCtrlEnum.DOTCtrlDVScaleValue).ParamVal)
 		TXT_DVScaledValue.Tag = DOTCtrlEnum.DOTCtrlDVScaleValue
