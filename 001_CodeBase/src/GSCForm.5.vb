@@ -465,7 +465,7 @@ NextGroupForSumGoals:
                     ReDim OptionNames(MaxParamIndex + 1)
                     For ParamIndex = 0 To MaxParamIndex
                         If IsValidVariableForApp(0, ParamIndex) = True Then
-                            OptionNames(ParamIndex) = GetGSCVarText(JctType, ParamIndex)
+                            OptionNames(JctTypeIndex) = GetGSCVarText(JctType, ParamIndex)
                             JctTypeIndex = JctTypeIndex + 1
                         End If
                     Next ParamIndex
