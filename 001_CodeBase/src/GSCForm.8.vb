@@ -389,6 +389,7 @@ Partial Friend Class GSCForm
                 Case 1     'case 1 -  Variable to be optimized: just get the string
                     'No addition to the combobox is needed
                     'This case only for display in Reports
+                    System.Windows.Forms.Cursor.Current = CurrentCursor
                     Exit Sub
                 Case 2     'case 2 the junction type of the variable being optimized
                     'Two types of variables are possible: Junctions or Pipes
@@ -492,6 +493,7 @@ Partial Friend Class GSCForm
                     widestring = bb.MeasureString(JctTypeName, CMB_VariableEditor.Font).Width
                     If CMB_VariableEditor.DropDownWidth < widestring Then CMB_VariableEditor.DropDownWidth = widestring
                 Next JctTypeName
+                bb.Dispose()
             End If
         End If
 		System.Windows.Forms.Cursor.Current = CurrentCursor
