@@ -107,10 +107,10 @@ Partial Friend Class GSCForm
                     If Len(LinkStr) > 0 Then
                         For k As Integer = 1 To .Rows - 1
                             If k = i Then GoTo NextInnerK
-                            ' A row follows this change when its link or its own object equals
-                            ' LinkStr. Every row tied to the same object therefore ends up with
-                            ' the same variable type and freshly reset bounds.
-                            If .TextMatrix(k, 6) = LinkStr Or .TextMatrix(k, 4) = LinkStr Then
+                            ' A row follows this change when its link equals LinkStr. Every row
+                            ' linked to the same object therefore ends up with the same variable
+                            ' type and freshly reset bounds.
+                            If .TextMatrix(k, 6) = LinkStr Then
                                 .TextMatrix(k, 5) = .TextMatrix(i, 5)
                                 AddDefaultVariableBounds(k)
                             ElseIf .TextMatrix(k, 4) = LinkStr Then
@@ -248,7 +248,12 @@ NextOuterK:
                                     Loop
                                     .TextMatrix(i, 4) = GetGSCGoalText(ObjType, GoalIndex)  'only one possible
                                     .Cell(CellPropertySettings.flexcpData, i, 4, i, 4) = "1"
-                                    .TextMatrix(i, 7) = COMPDATA.ParameterData.PreferredUnits(GetGSCGoalUnitType(ObjType, GoalIndex, False))
+                                    Dim tempIntUnitType As Integer = GetGSCGoalUnitType(ObjType, GoalIndex, False)
+                                    If tempIntUnitType >= 0 Then
+                                        .TextMatrix(i, 7) = COMPDATA.ParameterData.PreferredUnits(tempIntUnitType)
+                                    Else
+                                        .TextMatrix(i, 7) = "None"
+                                    End If
                                     .Cell(CellPropertySettings.flexcpData, i, 7, i, 7) = "1"
                                     .TextMatrix(i, 5) = GreaterConstant
                                     .Cell(CellPropertySettings.flexcpData, i, 5, i, 5) = "1"
@@ -271,7 +276,12 @@ NextOuterK:
                                     ObjType = -1
                                     .TextMatrix(i, 4) = GetGSCGoalText(ObjType, 0)  'only one possible
                                     .Cell(CellPropertySettings.flexcpData, i, 4, i, 4) = "1"
-                                    .TextMatrix(i, 7) = COMPDATA.ParameterData.PreferredUnits(GetGSCGoalUnitType(ObjType, 0, False))
+                                    Dim tempIntUnitType As Integer = GetGSCGoalUnitType(ObjType, 0, False)
+                                    If tempIntUnitType >= 0 Then
+                                        .TextMatrix(i, 7) = COMPDATA.ParameterData.PreferredUnits(tempIntUnitType)
+                                    Else
+                                        .TextMatrix(i, 7) = "None"
+                                    End If
                                     .Cell(CellPropertySettings.flexcpData, i, 7, i, 7) = "1"
                                     .TextMatrix(i, 5) = EqualConstant
                                     .Cell(CellPropertySettings.flexcpData, i, 5, i, 5) = "0"
@@ -458,7 +468,12 @@ NextOuterK:
                             GoalNum = GoalNum + 1
                         Loop
                         .TextMatrix(i, 4) = GetGSCGoalText(k, GoalNum)
-                        .TextMatrix(i, 7) = COMPDATA.ParameterData.PreferredUnits(GetGSCGoalUnitType(k, GoalNum, IsDifferentialGoal(i)))
+                        Dim tempIntUnitType As Integer = GetGSCGoalUnitType(k, GoalNum, IsDifferentialGoal(i))
+                        If tempIntUnitType >= 0 Then
+                            .TextMatrix(i, 7) = COMPDATA.ParameterData.PreferredUnits(tempIntUnitType)
+                        Else
+                            .TextMatrix(i, 7) = "None"
+                        End If
                     End If
             End Select
             ' This refits columns 2 through 13 after the goal row has changed.
