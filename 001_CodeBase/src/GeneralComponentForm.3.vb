@@ -237,6 +237,7 @@ EventExitSub:
                 If .TempObjIndex = 0 And .NumDataPoints = 0 Then TempRawDataObj = Nothing
             End With
         End If
+        FitCurveForm.Dispose()
     End Sub
 
     ''' <summary>
