@@ -181,7 +181,7 @@ Partial Friend Class GeneralComponentForm
                         End If
                     End If
 
-                    If .YValue(I, 1) > GetSpecialOutputFlags(0, True) Then
+                    If .YValue(I, 3) > GetSpecialOutputFlags(0, True) Then
                         GRD_LossMultiplier.set_TextMatrix(I, 4, ToSTR(.YValue(I, 3)))
                     Else
                         GRD_LossMultiplier.set_TextMatrix(I, 4, "")

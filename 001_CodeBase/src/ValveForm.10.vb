@@ -248,7 +248,7 @@ Partial Friend Class ValveForm
                         End If
                     End If
 
-                    If .YValue(I, 1) > GetSpecialOutputFlags(0, True) Then
+                    If .YValue(I, 3) > GetSpecialOutputFlags(0, True) Then
                         GRD_LossMultiplier.set_TextMatrix(I, 4, ToSTR(.YValue(I, 3)))
                     Else
                         GRD_LossMultiplier.set_TextMatrix(I, 4, "")
@@ -260,7 +260,7 @@ Partial Friend Class ValveForm
                             GRD_LossMultiplier.set_TextMatrix(I, 5, "")
                         End If
                     End If
-                    If .YValue(I, 1) > GetSpecialOutputFlags(0, True) Then
+                    If .YValue(I, 5) > GetSpecialOutputFlags(0, True) Then
                         GRD_LossMultiplier.set_TextMatrix(I, 6, ToSTR(.YValue(I, 5)))
                     Else
                         GRD_LossMultiplier.set_TextMatrix(I, 6, "")
@@ -272,7 +272,7 @@ Partial Friend Class ValveForm
                             GRD_LossMultiplier.set_TextMatrix(I, 7, "")
                         End If
                     End If
-                    If .YValue(I, 1) > GetSpecialOutputFlags(0, True) Then
+                    If .YValue(I, 7) > GetSpecialOutputFlags(0, True) Then
                         GRD_LossMultiplier.set_TextMatrix(I, 8, ToSTR(.YValue(I, 7)))
                     Else
                         GRD_LossMultiplier.set_TextMatrix(I, 8, "")
