@@ -161,6 +161,7 @@ Partial Friend Class GeneralComponentForm
         Dim DAIndex As Integer
         DesignAlertMgrFrm.HideObjectList = True
         DesignAlertMgrFrm.ShowDialog(Me)
+        DesignAlertMgrFrm.Dispose()
         Call DesignAlertMgr.FillDesignAlertCheckedList(LST_DesignAlerts, 1, False)
         ' With no junction index above zero, the refilled list is left with nothing checked.
         If Me.CurrentJctIndex > 0 Then
