@@ -120,7 +120,7 @@ Friend Class GeneralOptionsForm
 
     ''' <summary>
     ''' Stacks the visible panels under the label with 3 px gaps. With the designer sizes: 10+22=32,
-    ''' options 35..148, remember 151..186, buttons 189..236, so Height is 242. Load calls this, so
+    ''' options 35..148, remember 151..186, buttons 189..236, so the client height is 242. Load calls this, so
     ''' set the Show properties before the form loads.
     ''' </summary>
     Public Sub ArrangeForm(Optional ByRef MakeFormOnTop As Boolean = False)
@@ -171,7 +171,7 @@ Friend Class GeneralOptionsForm
             'both the cancel and help buttons are gone, so we just leave it alone
         End If
 
-        Me.Height = vert + 2 * mar_
+        Me.ClientSize = New System.Drawing.Size(Me.ClientSize.Width, vert + 2 * mar_)
 
     End Sub
 
@@ -226,6 +226,10 @@ Friend Class GeneralOptionsForm
         Me.ArrangeForm()
         Call SetFonts(Me)
 
+    End Sub
+
+    Private Sub GeneralOptionsForm_Shown(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Shown
+        Me.ArrangeForm()
     End Sub
 
     Public Sub ShowFormCenterScreen()
