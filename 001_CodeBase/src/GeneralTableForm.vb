@@ -272,8 +272,6 @@ Goodbye:
                 JUNCTION.SpecWindowPasteMultipliers(GRD_Data)
             Case mClear.Name
                 ClearRawData()
-                ' Puts the preferred units back into the units row after the header rebuild.
-                LoadDefaultUnits()
             Case mImport.Name
                 ' The import lets the user pick a file, so the wait cursor is dropped first.
                 Cursor.Current = Cursors.Default
@@ -307,6 +305,10 @@ Goodbye:
             Case FormUsageEnum.formusagePAmbientTable
                 LoadPAmbientTableHeader()
         End Select
+        If intResult = MsgBoxResult.Ok Then
+            ' Puts the preferred units back into the units row after the header rebuild.
+            LoadDefaultUnits()
+        End If
     End Sub
 
 
