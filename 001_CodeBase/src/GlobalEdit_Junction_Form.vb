@@ -965,7 +965,7 @@ Add_Exit:
         Dim xUserList As Integer
         Dim i As Integer
 
-        Dim SelectForm As New SelectSpecial_Form(False)
+        Using SelectForm As New SelectSpecial_Form(False)
         With SelectForm
             .AllowOnlyObjType = 1
             ' Pre-checks in the Select Special form the junctions already checked here; junctions
@@ -999,6 +999,7 @@ Add_Exit:
             Next i
             LST_Junctions.Visible = True
         End With
+        End Using
         If OPT_JunctionTypes_Specific.Checked And Me.CMB_JunctionTypes.AFTListSelectedValue = 0 Then
             Me.LBL_JctCount.Text = BuildSelectedItemCountDescription(Me.LST_Junctions, MaxJctIndex, "Selected:")
         Else
@@ -1187,6 +1188,7 @@ Add_Exit:
             CMB_JunctionTypes.Enabled = False
             CMB_ExistingJunctions.Enabled = True
             If CMB_ExistingJunctions.AFTListSelectedValue > 0 Then
+                UpdateAppliedJcts()
                 ' SetupEditGrid refills the grid from slot 0 right after this.
                 JctObj(CMB_ExistingJunctions.AFTListSelectedValue).FillEditGrid(GRD_SpecificJctChanges)
                 SetupEditGrid()
