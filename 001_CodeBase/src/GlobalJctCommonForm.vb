@@ -26,9 +26,10 @@ Friend Class GlobalJctCommonForm
 		' stale False from an earlier rejected entry would otherwise block OK.
 		CloseFormFlag = True
 		
-		' The pressure check is run directly here, so the entered pressure is validated on OK
-		' whether or not its Leave event fired.
+		' The pressure and temperature checks are run directly here, so the entered values are
+		' validated on OK whether or not their Leave events fired.
 		Call TXT_InitialPressure_Leave(TXT_InitialPressure, New System.EventArgs())
+		If TXT_InitialTemperature.Enabled Then Call TXT_InitialTemperature_Leave(TXT_InitialTemperature, New System.EventArgs())
         
 		If CloseFormFlag = False Then
             Exit Sub
