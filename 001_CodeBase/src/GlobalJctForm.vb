@@ -522,6 +522,7 @@ Friend Class GlobalJctForm
             End With
 			
 			InfoWindow.ShowDialog()
+			InfoWindow.Dispose()
 		End If
 		
 	End Sub
@@ -823,7 +824,8 @@ Friend Class GlobalJctForm
 			'check to see if the row is checked (selected by the user)
 			If c.Cell(CellPropertySettings.flexcpChecked, Row, 1, Row, 1) = CellCheckedSettings.flexChecked Then
 				ShowGEParamsSelected = True
-			ElseIf c.RowData(Row) = 0 Or Row = c.Rows - 1 Then
+			End If
+			If (c.RowData(Row) = 0 And c.Cell(CellPropertySettings.flexcpChecked, Row, 1, Row, 1) <> CellCheckedSettings.flexChecked) Or Row = c.Rows - 1 Then
 				If Row = c.Rows - 1 Then
 					LastRow = Row
 				Else
@@ -950,6 +952,7 @@ Friend Class GlobalJctForm
             SelectSpecialWin.ShowDialog()
             ' On cancel, the list is left unchanged.
             If FormWasCancelled(SelectSpecialWin) Then
+                SelectSpecialWin.Dispose()
                 Exit Sub
             End If
             'turn off visibility for speed
@@ -969,6 +972,7 @@ Friend Class GlobalJctForm
             Next
             LST_Junctions.Visible = True
         End With
+        SelectSpecialWin.Dispose()
 
         'Display number of selected junctions
         If GetOption(FRM_JunctionType, -1) = 0 Then

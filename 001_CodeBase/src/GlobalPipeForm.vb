@@ -623,7 +623,10 @@ Friend Class GlobalPipeForm
         Cursor.Current = Cursors.Default
         SpecialForm.ShowDialog(Me)
 
-        If FormWasCancelled(SpecialForm) Then Exit Sub
+        If FormWasCancelled(SpecialForm) Then
+            SpecialForm.Dispose()
+            Exit Sub
+        End If
 
         ' The list is hidden while every check is rewritten, so it is not repainted once per item.
         Me.LST_Pipes.Visible = False
@@ -643,6 +646,7 @@ Friend Class GlobalPipeForm
             Me.LST_Pipes.SelectedItems.Clear()
             Me.LST_Pipes.Visible = True
         End With
+        SpecialForm.Dispose()
 
         Me.LBL_PipeCount.Text = BuildSelectedItemCountDescription(Me.LST_Pipes, MaxPipeIndex, "Selected:")
 
@@ -868,6 +872,7 @@ Friend Class GlobalPipeForm
                 Call .ShowDataWithArray(0, 0, ErrorArray, ErrorCount, True, True)
             End With
             InfoForm.ShowDialog(Me)
+            InfoForm.Dispose()
         End If
 
         ' The cursor saved on entry is put back, whether or not the error window was shown.
