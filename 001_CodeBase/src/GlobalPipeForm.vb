@@ -747,9 +747,12 @@ Friend Class GlobalPipeForm
             For i = 1 To .Rows - 1
                 If .Cell(CellPropertySettings.flexcpChecked, i, 1, i, 1) = CellCheckedSettings.flexChecked Then
                     CheckFlag = True
-                ' A group ends at a header row, or at the last row when that row is unchecked. At
-                ' a header, the group runs up to the row before it; at the last row, it includes
-                ' that row.
+                    If i = .Rows - 1 Then 'last item checked also ends the final group.
+                        EndingRow = i
+                        LastItemReached = True
+                    End If
+                ' A group ends at a header row, or at the last row. At a header, the group runs
+                ' up to the row before it; at the last row, it includes that row.
                 ElseIf .RowData(i) = 0 Or i = .Rows - 1 Then 'end of collapsed category...look for selected to determine to expand or collapse from SelectedStartingRow
                     If i = .Rows - 1 Then 'special case for last item.
                         EndingRow = i
