@@ -12,6 +12,7 @@ Friend Class GraphAnnotation_Form
     Dim OldBackColor As Color
     Dim OldForeColor As Color
     Dim OldConnectorStyle As Charts.AnnotationConnectorStyle
+    Dim OldShapeKind As Charts.ShapeKind
 
     Dim CurrentFont As Font
     Dim loaded As Boolean
@@ -48,6 +49,7 @@ Friend Class GraphAnnotation_Form
         OldBackColor = CurrentLabel.BackColor
         OldForeColor = CurrentLabel.TextColor
         OldConnectorStyle = CurrentLabel.ConnectorStyle
+        OldShapeKind = CurrentLabel.ShapeKind
 
         ' A new annotation is removed by Cancel, so a separate Delete is not offered.
         If IsNew Then cmdDelete.Visible = False
@@ -118,6 +120,9 @@ Friend Class GraphAnnotation_Form
             CurrentLabel.TextColor = OldForeColor
             CurrentLabel.TextAlignment = OldTextAlign
             CurrentLabel.ConnectorStyle = OldConnectorStyle
+            CurrentLabel.ShapeKind = OldShapeKind
+            CurrentLabel.Font = OldFont
+            CurrentFont = OldFont
         Catch ex As Exception
         End Try
         ' Cleared so reloading the controls does not write back to the annotation through the
@@ -126,10 +131,11 @@ Friend Class GraphAnnotation_Form
         LoadLabel()
     End Sub
     ''' <summary>
-    ''' Every edit is already applied to the annotation, so OK only records a copy in
-    ''' LastAnnotation.
+    ''' Other edits are already applied to the annotation, so OK takes the text from the box and
+    ''' records a copy in LastAnnotation.
     ''' </summary>
     Private Sub cmdOK_Click(sender As Object, e As EventArgs) Handles cmdOK.Click
+        CurrentLabel.Text = txtLabel.Text
         LastAnnotation = New CGraphSetFormat.Annotation(CurrentLabel)
         Me.Close()
     End Sub
