@@ -18,12 +18,13 @@ Public Class GraphCancel
             areaSize.Y += myScreen.Bounds.Height / 2
             Me.Location = areaSize
             Me.Show()
-            ' This is 40 pixels above centre on the primary screen. For example, a height of 1080
-            ' and a form height of 128 give 1080/2 - 64 - 40 = 436.
-            Me.Top = Windows.Forms.Screen.PrimaryScreen.Bounds.Height / 2 - Me.Height / 2 - 40
+            ' This is 40 pixels above centre on the screen holding FORMMDI. For example, a screen top of 0,
+            ' a height of 1080 and a form height of 128 give 0 + 1080/2 - 64 - 40 = 436.
+            Me.Top = myScreen.Bounds.Top + myScreen.Bounds.Height / 2 - Me.Height / 2 - 40
         End If
         Me.BringToFront()
         txtMessage.Text = msg
+        btnCancel.Visible = AllowCancel
         ' An empty message hides the window but leaves DisplayStatusCancel as it was.
         If msg = "" Then Me.Visible = False
         btnCancel.Focus()
