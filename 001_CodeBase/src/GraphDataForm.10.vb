@@ -65,7 +65,7 @@ Partial Friend Class GraphDataForm
 							End If
 						End With
 					Else
-						If (fp.PipeTagCommon = CInt(GRD_GradelinePipes.TextMatrix(eventArgs.Row, eventArgs.Col))) Then
+						If (fp.PipeTagCommon <> CInt(GRD_GradelinePipes.TextMatrix(eventArgs.Row, eventArgs.Col))) Then
 							If fp.PipeTagFirst = fp.PipeTagCommon Then
 								fp.PipeTagCommon = fp.PipeTagLast
 							Else
@@ -495,7 +495,9 @@ Partial Friend Class GraphDataForm
 		SetGridColAlignment(GRD_ForcesGraphData, TextAlignEnum.LeftCenter, 2, 1, TextAlignEnum.CenterTop)
 		SetGridColAlignment(GRD_ForcesGraphData, TextAlignEnum.LeftBottom, 1, 1, TextAlignEnum.CenterTop)
 		
-		GRD_ForcesGraphData.AutoSize(Index)
+		For Index = 0 To 9
+			GRD_ForcesGraphData.AutoSize(Index)
+		Next
 	End Sub
 	
 	Private Sub SetupPumpData()
