@@ -317,6 +317,9 @@ Partial Friend Class GraphDataForm
 
             'Finalize the points
             AORPORProc.FinalizePoints(JunctionIndex, PumpSpeed, False)
+            If ShowCorrectedCurves Then
+                AORPORProc.FinalizePoints(JunctionIndex, PumpSpeed, True)
+            End If
 
             If ShowOriginalCurves And PlotPump Then
                 Select Case PumpSpeed
