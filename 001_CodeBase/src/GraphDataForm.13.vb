@@ -406,9 +406,9 @@ Partial Friend Class GraphDataForm
                 End If
 
                 With FORMGraph
-                    ' Only solves up to NoOfFlowPoints go into the system series. The extra
+                    ' Only solves up to NoOfFlowPoints + 1 go into the system series. The extra
                     ' solves added at 255 feed only the pump station data.
-                    If FlowPt <= NoOfFlowPoints Then
+                    If FlowPt <= NoOfFlowPoints + 1 Then
                         If ShowOriginalCurves Then
                             SystemRdg = SystemReading
                             GraphFlowPt = PumpCorrectionFlowPt
