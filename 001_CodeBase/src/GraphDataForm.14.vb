@@ -201,6 +201,11 @@ Partial Friend Class GraphDataForm
             DataHeadFactor(i) = IntakeDensity(i) * SystemData.Gravity * 0.0069444438888889
 
             DataPumpSpeed(i) = GetPumpSpeedLocal(PumpJct(i), False)
+            If PumpRelationshipIndex = 1 Then
+                DataFlowPercent(i) = CSng(1 / TotalPumps)
+            Else
+                DataFlowPercent(i) = 1
+            End If
         Next
 
         If debug Then
@@ -372,7 +377,11 @@ Partial Friend Class GraphDataForm
 
                     If debug Then
 
-                        TempLineOutputAnyUnits = DataFlowPercent(i) * TotalPumps * TotalSystemFlow
+                        If PumpRelationshipIndex = 1 Then
+                            TempLineOutputAnyUnits = DataFlowPercent(i) * TotalPumps * TotalSystemFlow
+                        Else
+                            TempLineOutputAnyUnits = DataFlowPercent(i) * TotalSystemFlow
+                        End If
 
 
                         StringText = "Pump " & JctObj(PumpJct(i)).NumberAndName(True, 1, True) & _
