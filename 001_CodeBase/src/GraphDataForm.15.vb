@@ -152,9 +152,12 @@ Partial Friend Class GraphDataForm
         ' intervals.
         DataPoints = CInteger(cmb_PvSDataPoints.Text, False) - 1
 
-        CalcDensity(ReturnedListPtr) = CSng(DensityStaticInPipe(JctObj(JunctionArray(ReturnedListPtr)).PipeIndex(1), 2, -1.0E+20))
-        RelativeDensity(ReturnedListPtr) = CSng(CalcDensity(ReturnedListPtr) * SystemData.Gravity * 0.0069444438888889)
-        PumpSpeedAtEachPoint(ReturnedListPtr) = GetPumpSpeedLocal(JunctionArray(ReturnedListPtr), False)
+        For ReturnedListPtr = 1 To NumberOfCurvesToGraph
+            CalcDensity(ReturnedListPtr) = CSng(DensityStaticInPipe(JctObj(JunctionArray(ReturnedListPtr)).PipeIndex(1), 2, -1.0E+20))
+            RelativeDensity(ReturnedListPtr) = CSng(CalcDensity(ReturnedListPtr) * SystemData.Gravity * 0.0069444438888889)
+            PumpSpeedAtEachPoint(ReturnedListPtr) = GetPumpSpeedLocal(JunctionArray(ReturnedListPtr), False)
+            FlowFractionForEachPump(ReturnedListPtr) = 1.0F / NumberOfCurvesToGraph
+        Next 'ReturnedListPtr
         If Err1stCheck Then
             ExpText = "Curves shown as:"
             ExpText = ExpText & vbCr & vbTab & PressureParameterText(YDataNum, 0, 0, False)
