@@ -60,6 +60,8 @@ Partial Friend Class GraphDataForm
         Dim ShowInEnGauge As Boolean
         Dim GraphCurveType As Integer
 
+        On Error GoTo MayDay
+
         DevExpressArray = New Double(GlobalMod.MaxJctIndex) {}
 
         NumPumps = PumpCalcList.Count
