@@ -28,6 +28,7 @@ Partial Friend Class GraphDataForm
         Dim sCorrect As String = ""
         Dim sMin As String = ""
         Dim sEfficiency As String = " Curve"
+        Dim sPumpOrCompressor As String = PumpOrCompressor
         For i = 0 To FORMGraph.GRA_Data.Series.Count - 1
 
             slist.Clear()
@@ -39,6 +40,7 @@ Partial Friend Class GraphDataForm
             sCorrect = ""
             sMin = ""
             sEfficiency = " Curve"
+            PumpOrCompressor = sPumpOrCompressor
 
             'check if legend is a composite
             If slist.Contains("COMPOSITE") Then
