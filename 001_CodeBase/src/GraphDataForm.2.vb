@@ -361,7 +361,6 @@ Partial Class GraphDataForm
                                     End If
                                 End If
                             Next I
-                            List1.SelectedIndex = -1
                             List1.Visible = True
                         End If
                     End With
@@ -406,6 +405,7 @@ Partial Class GraphDataForm
                         End If
                     End With
                 End If
+                FRM.Dispose()
         End Select
     End Sub
 
