@@ -536,7 +536,7 @@ Partial Friend Class GraphDataForm
                             NumSetTitles(i) = MaxDesignAlertDescriptionY2
                         End If
                         If MinDesignAlertExistsY2 Then
-                            NumSetTitles(i + 1) = MinDesignAlertDescriptionY2
+                            NumSetTitles(i) = MinDesignAlertDescriptionY2
                         End If
                     End If
 
