@@ -163,7 +163,7 @@ Partial Friend Class GraphDataForm
                 End If
             End If
 
-            If Me.cmb_ProfilePathType.SelectedIndex = 0 Then
+            If Me.cmb_GradelinePathType.SelectedIndex = 0 Then
                 'only load the pipes if theprevious condition wasnt ame or no pipes have been loaded
                 If AllStationsInOutput = False Or Me.chklst_GradelinePipes.Items.Count = 0 Then
                     LoadPipesIntoList(chklst_GradelinePipes, True, True, True)
