@@ -42,6 +42,7 @@ Partial Friend Class GraphDataForm
             .List3.Clear()
             .Parameters.Clear()
             .Multiparams.Clear()
+            .MultiPumps.Clear()
 
             ' A FormUsageType not listed here saves only the emptied lists plus AutoRun.
             Select Case FormUsageType
