@@ -24,8 +24,7 @@ Partial Friend Class GraphDataForm
         Dim temp1 As String
 
         ' Any exception below ends the restore with the controls only partly set. The outer Catch
-        ' is empty, so GraphParamsLoadError stays "" in that case; only the "-1" prefix sets an
-        ' error text.
+        ' then sets GraphParamsLoadError, as the "-1" prefix does.
         Try
             ' Exit Sub inside Try still runs Finally, so even an empty string clears Converted and
             ' LoadingParams, revalidates, resizes and repaints the selected tab.
@@ -561,8 +560,10 @@ Partial Friend Class GraphDataForm
 
                         Else
                             'this is the old format with the pump group hardcoded from earlier versions
-                            chklst_PvSMultiplePumps.SetItemChecked( _
-                               chklst_PvSMultiplePumps.AFTListGetIndex(CInt(Val(temp1))), True)
+                            i = chklst_PvSMultiplePumps.AFTListGetIndex(CInt(Val(temp1)))
+                            If i > -1 Then
+                                chklst_PvSMultiplePumps.SetItemChecked(i, True)
+                            End If
                         End If
                     Next
 
@@ -953,6 +954,7 @@ Partial Friend Class GraphDataForm
 
             End Select
         Catch ex As Exception
+            GraphParamsLoadError = "There was an error loading the parameters for this graph. Please check your parameters and re-generate."
         Finally
             ' Cleared on every path, so the old-number conversion of List1 done in the branches
             ' above is not repeated on this DataGraphSet.
