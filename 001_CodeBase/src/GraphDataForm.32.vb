@@ -287,7 +287,7 @@ Partial Friend Class GraphDataForm
                                 If TempGraphColl(FORMCount).GraphAxisY2.Title.Tag Is Nothing Then
                                     'do nothing
                                 Else
-                                    If TempGraphColl(FORMCount).GraphAxisY2.Title.Tag.ToString <> CType(FORMGraph.GraphAxisY2.Title, Title).Text Then
+                                    If TempGraphColl(FORMCount).GraphAxisY2.Title.Tag.ToString <> CType(TempGraphColl(FORMCount).GraphAxisY2.Title, Title).Text Then
                                         FormatObject.FormatChildList(FORMCount - 1).KeepY2 = CType(TempGraphColl(FORMCount).GraphAxisY2.Title, Title).Text
                                     End If
                                 End If
@@ -446,7 +446,7 @@ Partial Friend Class GraphDataForm
                                 Else
                                     CType(TempGraphColl(FORMCount).GraphAxisY2.Title, Title).Text = tcolColumns.KeepY2
                                 End If
-                                If FORMCount = 0 Then
+                                If FORMCount = 0 OrElse FormatObj Is Nothing Then
                                     FormatObj = tcolColumns
                                 Else
                                     FormatObj.FormatChildList.Add(tcolColumns)
@@ -510,7 +510,7 @@ Partial Friend Class GraphDataForm
         Dim itemCur As Control
         Dim colorToUse As System.Drawing.Color
         If Modal Then
-            e.Graphics.FillRectangle(New SolidBrush(System.Drawing.SystemColors.Control), e.Graphics.ClipBounds)
+            e.Graphics.FillRectangle(System.Drawing.SystemBrushes.Control, e.Graphics.ClipBounds)
             For Each itemCur In tabCur.Controls
                 If TypeOf itemCur Is Panel Then
                     ' BackColor is set only when it differs, because each change repaints the
