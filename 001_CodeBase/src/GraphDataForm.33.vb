@@ -71,7 +71,7 @@ Partial Friend Class GraphDataForm
                 pnl_Apply.Left = CInt(Me.ClientRectangle.Width / 2 - (pnl_Apply.Width) / 2)
                 If pnlCurrent Is Nothing Then
 
-                    width = pnlBottom.Top
+                    width = Me.Width + 6
                     height = Me.Height - 42 + 2
                     pnlBottom.Height = 42
                     ' With no panel on the page, a disabled form always reserves the stacked
@@ -550,7 +550,7 @@ Partial Friend Class GraphDataForm
         ResizeMe()
         lbl_XTSParameters.UpdateText()
         cmb_XTSParameterY.Invalidate()
-        cmb_XTSParameterY.Invalidate()
+        cmb_XTSParameterY2.Invalidate()
         cmb_XTSYUnits.Invalidate()
         cmb_XTSY2Units.Invalidate()
     End Sub
