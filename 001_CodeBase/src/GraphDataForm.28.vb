@@ -304,6 +304,7 @@ Partial Friend Class GraphDataForm
     End Sub
     Private Sub cmb_XUnits_SlurrySystem_DrawItem(sender As System.Object, e As System.Windows.Forms.DrawItemEventArgs) Handles cmb_SlurryXUnits.DrawItem
         e.DrawBackground()
+        If e.Index < 0 Then Exit Sub
         Dim txt As String
         ' While the inverse-time label is visible, the unit names are drawn with "^-1" so the list
         ' reads as a rate. The stored item names stay unchanged.

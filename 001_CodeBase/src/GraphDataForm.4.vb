@@ -413,6 +413,7 @@ EndCombo:
 
     Private Sub chklst_ProfilePipes_Drawitem(ByVal sender As Object, ByVal e As System.Windows.Forms.DrawItemEventArgs) Handles chklst_ProfilePipes.DrawItem
         e.DrawBackground()
+        If e.Index < 0 Then Exit Sub
         ' Indeterminate items are drawn in grey to show they are locked. All others are drawn in
         ' black.
         If chklst_ProfilePipes.GetItemCheckState(e.Index) <> CheckState.Indeterminate Then
@@ -616,12 +617,11 @@ EndCombo:
                 'We just check if a unit is different from the unit of the first selected
                 'parameter. Now the number of parameters that we check is formulaic.
                 With List1
-                    ' The reference here is the last entry in CheckedItems, which is the highest
-                    ' checked index.
-                    Tag1 = .CheckedItems.Item(.CheckedItems.Count - 1).Value
+                    ' The highlighted checked item sets the reference unit type.
+                    Tag1 = .SelectedItem.Value
                     Unit1 = PipeOutputParams(PipeProfileParameters(Tag1).InletPipeOutputType).UnitType
                     For ItemNdx = 0 To .Items.Count - 1
-                        ' The highlighted item is skipped even when it is not the reference item.
+                        ' The highlighted item is the reference, so it is skipped.
                         If ItemNdx <> .SelectedIndex Then
                             'only check if the ndx isn't the same
                             If .GetItemChecked(ItemNdx) = True Then
