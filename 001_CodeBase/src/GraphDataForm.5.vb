@@ -25,7 +25,7 @@ Partial Friend Class GraphDataForm
         Dim ErrorMessage As String = ""
         Dim nOrder As Integer = 1
 
-        Dim FoundDefaultPump As Boolean = True
+        Dim FoundDefaultPump As Boolean = False
         Dim showCorrected As Boolean = False
 
         ' The checks run in order and only the first failing one is reported. Curve type 0 with no
@@ -197,7 +197,7 @@ Partial Friend Class GraphDataForm
                                         sortedSeries.Add("Q" & pumpName & oneSeries.LegendText, oneSeries)
                                     ElseIf oneSeries.LegendText.Contains("POR") Then
                                         sortedSeries.Add("P" & pumpName & oneSeries.LegendText, oneSeries)
-                                    ElseIf pumpName.ToUpper().Contains("CORRECTED") Then
+                                    ElseIf pumpName.ToUpper().Contains("CORRECTED") And Not pumpName.ToUpper().Contains("UNCORRECTED") Then
                                         sortedSeries.Add("CA" & pumpName & "X" & oneSeries.LegendText, oneSeries)
                                     ElseIf oneSeries.LegendText.ToUpper().Contains("MIN") Then
                                         sortedSeries.Add("CB" & pumpName & oneSeries.LegendText, oneSeries)
