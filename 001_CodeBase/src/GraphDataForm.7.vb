@@ -351,7 +351,7 @@ Partial Class GraphDataForm
                 Else
                     ' The end must be strictly greater. For example, start 100 and end 100 is
                     ' rejected.
-                    If Val(txt_SystemFlowEnd.Text) <= Val(txt_SystemFlowStart.Text) Then
+                    If CDbl(txt_SystemFlowEnd.Text) <= CDbl(txt_SystemFlowStart.Text) Then
                         ErrorProvider1SetError(txt_SystemFlowEnd, "Value must be greater than Start Flow")
                         ErrorsExist = True
                     End If
