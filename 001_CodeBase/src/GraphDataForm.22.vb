@@ -359,7 +359,7 @@ Partial Friend Class GraphDataForm
                                 End If
                             End If
                         Else
-                            If .PipeTagCommon = CInt(GRD_ProfilePipes.TextMatrix(Group.Item1, 3)) Then
+                            If .PipeTagCommon <> CInt(GRD_ProfilePipes.TextMatrix(Group.Item1, 3)) Then
                                 If .PipeTagFirst = .PipeTagCommon Then
                                     .PipeTagCommon = .PipeTagLast
                                 Else

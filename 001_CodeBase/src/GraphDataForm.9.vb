@@ -275,6 +275,7 @@ Partial Friend Class GraphDataForm
 		' Store the pipe index from the listbox in the array
 		ArraySize = 1
 		NumPipes = List1.CheckedItems.Count
+		ReDim SelectedPipeTags(0)
 
 		For Index = 0 To List1.Items.Count - 1
 
@@ -581,8 +582,8 @@ Partial Friend Class GraphDataForm
 					End If
 				Else
 					' Without a resolved common pipe, the common tag switches between first
-					' and last when the cell still holds the current common tag.
-					If CurrentFlowPath.PipeTagCommon = CInt(GRD_ProfilePipes(eventArgs.Row, eventArgs.Col)) Then
+					' and last when the cell no longer holds the current common tag.
+					If CurrentFlowPath.PipeTagCommon <> CInt(GRD_ProfilePipes(eventArgs.Row, eventArgs.Col)) Then
 						If CurrentFlowPath.PipeTagFirst = CurrentFlowPath.PipeTagCommon Then
 							CurrentFlowPath.PipeTagCommon = CurrentFlowPath.PipeTagLast
 						Else
