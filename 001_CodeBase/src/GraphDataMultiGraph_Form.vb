@@ -755,7 +755,7 @@ Friend Class GraphDataMultiGraph_Form
                 End If
 
                 PrevUnitType = newtype
-                GetCorrectUnits(tvw_Params.FocusedNode)
+                GetCorrectUnits(e.Node)
                 CheckLengthUnits()
             End If
 
@@ -851,6 +851,7 @@ Friend Class GraphDataMultiGraph_Form
                             DR1 = ParametersAndUnits.Tables(0).Rows.Find(parmNo)
                             If DR1 Is Nothing Then
                                 nd.SetValue(clUnitsDisp, "")
+                                UnitType = -1
                             Else
                                 UnitType = ParametersAndUnits.Tables(0).Rows.Find(parmNo)(2)
                             End If
@@ -888,6 +889,7 @@ Friend Class GraphDataMultiGraph_Form
                                 DR1 = ParametersAndUnits.Tables(0).Rows.Find(parmNo)
                                 If DR1 Is Nothing Then
                                     nd.Nodes(0).SetValue(clUnitsDisp, "")
+                                    UnitType = -1
                                 Else
                                     UnitType = ParametersAndUnits.Tables(0).Rows.Find(parmNo)(2)
                                 End If
@@ -902,7 +904,7 @@ Friend Class GraphDataMultiGraph_Form
                                 If UnitType < 0 Or parmNo = 0 Then
                                     nd.Nodes(0).SetValue(clUnitsDisp, "")
                                 Else
-                                    nd.Nodes(0).SetValue(clUnitsDisp, ComponentData.ParameterData.PreferredUnits(UnitType))
+                                    nd.Nodes(0).SetValue(clUnitsDisp, GetCustomDisplayUnit(UnitType, ComponentData.ParameterData.PreferredUnits(UnitType)))
                                 End If
                             End If
                         Catch ex As Exception
@@ -1214,6 +1216,7 @@ Friend Class GraphDataMultiGraph_Form
 
             Dim bgColor As New SolidBrush(SystemColors.Control)
             e.Graphics.FillRectangle(bgColor, e.Bounds)
+            bgColor.Dispose()
 
             ControlPaint.DrawBorder3D(e.Graphics, e.Bounds, Border3DStyle.RaisedInner)
 
@@ -1234,6 +1237,7 @@ Friend Class GraphDataMultiGraph_Form
                 Dim _topImg As Integer = e.Bounds.Top + (e.Bounds.Height - _img.Height) / 2
                 If flipHorz Then _img.RotateFlip(RotateFlipType.RotateNoneFlipX)
                 e.Cache.Graphics.DrawImage(_img, New Point(_leftImg, _topImg))
+                If Not IsLast Then _img.Dispose()
             End If
         Catch ex As Exception
 
