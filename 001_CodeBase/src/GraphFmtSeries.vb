@@ -92,10 +92,10 @@ Public Class GraphFmtSeries
         pnlLines.Height = pnlLines.Controls.Count * gh
 
         Dim showheight As Integer
-        ' Past 10 rows only 3 are shown and pnlSeries scrolls the rest. With 12 rows 28 high,
-        ' pnlLines is 336 tall and 84 is visible.
+        ' Past 10 rows only 10 are shown and pnlSeries scrolls the rest. With 12 rows 28 high,
+        ' pnlLines is 336 tall and 280 is visible.
         If pnlLines.Controls.Count > 10 Then
-            showheight = 3 * gh
+            showheight = 10 * gh
         Else
             showheight = pnlLines.Controls.Count * gh
         End If
@@ -164,6 +164,8 @@ Public Class GraphFmtSeries
         End If
 
         frmPallete.ShowDialog()
+        frmPallete.Controls.Remove(pnlPalette)
+        frmPallete.Dispose()
 
     End Sub
 
@@ -276,11 +278,13 @@ Public Class GraphFmtSeries
             s.Reset()
         Next
 
-        ' This runs after the rows are reset. A change of index here overrides their restored dash
-        ' style.
+        ' This runs after the rows are reset. The change handler is muted here so their restored
+        ' dash style is kept.
+        loading = True
         cmbLineStyle.SelectedIndex = 1
         tbLineThick.Value = 2
         lblLineThick.Text = CStr(2)
+        loading = False
 
 
     End Sub

@@ -81,10 +81,10 @@ Friend Class GraphFormatSeries_Form
         Next i
         pnlLines.Height = pnlLines.Controls.Count * h2
 
-        ' With more than 10 rows, only three are shown and pnlSeries scrolls. For 28 px rows, 12
-        ' rows give a 336 px list in an 84 px window, and 5 rows give 140 px.
+        ' With more than 10 rows, only ten are shown and pnlSeries scrolls. For 28 px rows, 12
+        ' rows give a 336 px list in a 280 px window, and 5 rows give 140 px.
         If pnlLines.Controls.Count > 10 Then
-            H = 3 * h2
+            H = 10 * h2
         Else
             H = pnlLines.Controls.Count * h2
         End If
@@ -253,9 +253,11 @@ Friend Class GraphFormatSeries_Form
         For Each ctrl In pnlLines.Controls
             ctrl.Reset()
         Next
+        loading = True
         Me.cmbLineStyle.SelectedIndex = 1
         Me.tbLineThick.Value = 2
         Me.lblLineThick.Text = 2
+        loading = False
 
     End Sub
 
