@@ -101,6 +101,7 @@ Friend Class GraphFmtUC
     End Sub
 
     Friend Sub SetSeriesFromControls()
+        If Series Is Nothing Then Exit Sub 'occurs for polar series which do not have control ability
         If TypeOf Series.View Is LineSeriesView Then
             CType(Series.View, LineSeriesView).LineStyle.Thickness = tbLineThick.Value
             ' Series must be set and both combos must hold a selection before this runs, so
