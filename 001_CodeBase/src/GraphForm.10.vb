@@ -17,7 +17,7 @@ Partial Friend Class GraphForm
 
     Private Sub Saveimage()
         Try
-            Dim image As System.Drawing.Image = GraphGetImage(System.Drawing.Imaging.ImageFormat.Png)
+            Using image As System.Drawing.Image = GraphGetImage(System.Drawing.Imaging.ImageFormat.Png)
             If (Not System.IO.Directory.Exists(My.Computer.FileSystem.SpecialDirectories.Temp & "\AFTBitmaps")) Then
                 System.IO.Directory.CreateDirectory(My.Computer.FileSystem.SpecialDirectories.Temp & "\AFTBitmaps")
             End If
@@ -28,6 +28,7 @@ Partial Friend Class GraphForm
             ' The count only advances after a save succeeds, so a failed frame leaves no gap in
             ' the numbering.
             AnimationBitmapCount = AnimationBitmapCount + 1
+            End Using
         Catch xcp As Exception
         End Try
     End Sub
@@ -126,6 +127,7 @@ Partial Friend Class GraphForm
         pb.StartPosition = FormStartPosition.CenterScreen
         pb.Show()
         pb.ShowGenericMessage(AFTAppName, " Creating AVI Movie...", True)
+        Dim manager As AviManager = Nothing
         Try
 
             ' An empty match list makes FileList(0) throw. The catch below then shows the
@@ -135,8 +137,9 @@ Partial Friend Class GraphForm
             ' number to a fixed width.
             Array.Sort(FileList)
             Dim b As Bitmap = Drawing.Image.FromFile(FileList(0))
-            Dim manager As New AviManager(fn, False)
+            manager = New AviManager(fn, False)
             Dim stream As VideoStream = manager.AddVideoStream(False, 10.0, b)
+            b.Dispose()
             Dim i As Int32 = 0
 
             'Frame 0 was already added but it doesn't hurt
@@ -159,8 +162,10 @@ Partial Friend Class GraphForm
             Next
             pb.Close()
             manager.Close()
+            manager = Nothing
             Return True
         Catch ex As Exception
+            If manager IsNot Nothing Then manager.Close()
             pb.Close()
             MsgBox(ex.ToString)
             Return False
@@ -184,6 +189,7 @@ Partial Friend Class GraphForm
             FORMGraphFormatting.reInit()
 
         End If
+        gras.Dispose()
     End Sub
     ''' <summary>
     ''' The main window's Show Junctions and Legend buttons, just set for the graph in front, shown
@@ -245,7 +251,7 @@ Partial Friend Class GraphForm
             Dim xy As XYDiagram = chart.Diagram
             If xy Is Nothing Then Exit Sub
             xy.AxisX.WholeRange.Auto = True
-            xy.AxisY.WholeRange.Auto = False
+            xy.AxisY.WholeRange.Auto = True
         Catch ex As Exception
 
         End Try
