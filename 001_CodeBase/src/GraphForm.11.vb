@@ -258,6 +258,7 @@ Partial Friend Class GraphForm
         ' over it ends up in the image.
         Dim p As PointF = g.pnlMultiGraph.PointToScreen(New Point(3, 3))
         gphics.CopyFromScreen(p.X, p.Y, 0, 0, rect.Size, CopyPixelOperation.SourceCopy)
+        gphics.Dispose()
 
         Return bm
 
@@ -269,9 +270,11 @@ Partial Friend Class GraphForm
         Dim width As Integer
         Dim top As Integer
 
-        ' The width is the widest image and the height is the sum of all heights. An empty list
+        ' The width is the widest image and the height is the sum of all heights plus a 1-pixel
+        ' gap between images. An empty list
         ' gives 0x0, and the Bitmap constructor throws ArgumentException for that.
         For Each im As Bitmap In images.Values
+            If height > 0 Then height += 1
             height += im.Height
             If width < im.Width Then width = im.Width
         Next
@@ -289,6 +292,9 @@ Partial Friend Class GraphForm
             gphic.DrawImage(im, 0, top)
             top += im.Height + 1
         Next
+
+        brsh.Dispose()
+        gphic.Dispose()
 
         Return bm
 
@@ -418,7 +424,7 @@ Partial Friend Class GraphForm
         If PrintPReview Then
             e.Graphics.FillRectangle(Brushes.White, e.ClipRectangle)
         Else
-            If docGraphTiler.ControllerGraph Is Nothing Then
+            If docGraphTiler Is Nothing OrElse docGraphTiler.ControllerGraph Is Nothing Then
                 DrawBorder(e)
             Else
                 If docGraphTiler.ControllerGraph.AnimationMode = AnimationModeEnum.AnimationModePlay Then
