@@ -183,7 +183,7 @@ Partial Class GraphForm
                     GraphSetFonts(GraphAreaEnum.XAxis, New Font(dCom.Font.FontFamily.Name, GraphAxisX.Title.Font.Size, dCom.Font.Style))
                     GraphSetFonts(GraphAreaEnum.YAxis, New Font(dCom.Font.FontFamily.Name, GraphAxisY.Title.Font.Size, dCom.Font.Style))
                     GraphSetFonts(GraphAreaEnum.YAxis2, New Font(dCom.Font.FontFamily.Name, GraphAxisY2.Title.Font.Size, dCom.Font.Style))
-                    GraphSetFonts(GraphAreaEnum.Legend, New Font(dCom.Font.FontFamily.Name, GraphAxisY2.Title.Font.Size, dCom.Font.Style))
+                    GraphSetFonts(GraphAreaEnum.Legend, New Font(dCom.Font.FontFamily.Name, GRA_Data.Legend.Font.Size, dCom.Font.Style))
                 End If
 
             ' These commands have no action here, but they still reach the refresh steps after
@@ -237,6 +237,7 @@ Partial Class GraphForm
                 fmSer.StartPosition = FormStartPosition.CenterScreen
                 fmSer.SetSeries(Me.GRA_Data)
                 fmSer.ShowDialog()
+                fmSer.Dispose()
 
             Case tb_Gr_FmtTitle.Name
                 Me.SetupFormatMenu(GraphAreaEnum.Header, False)

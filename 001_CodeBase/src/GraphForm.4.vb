@@ -456,6 +456,7 @@ SkipGraphGroupCode:
                 End If
                 frm.SetSeries(Me.GRA_Data)
                 frm.ShowDialog()
+                frm.Dispose()
                 If FORMGraphFormatting.Visible Then
                     FORMGraphFormatting.reInit()
                 Else
