@@ -93,7 +93,7 @@ Partial Friend Class GraphForm
             ' Picks one of four connector angles from which half of the visible X and Y ranges the
             ' point falls in. For example, with a Y range of 0..100, a value of 30 is below 100 -
             ' 50, so 35 or 145 is used.
-            If pt.NumericalArgument < xrange / 2 Then
+            If pt.NumericalArgument < (GraphAxisX.VisualRange.MaxValue - xrange / 2) Then
 
                 If pt.Values(0) < (GraphAxisY.VisualRange.MaxValue - yrange / 2) Then
                     rp.Angle = 35
