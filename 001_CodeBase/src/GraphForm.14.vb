@@ -108,7 +108,7 @@ Partial Friend Class GraphForm
                 'the same for the y2 axis, and the x axis
 
 
-                If e.X < ChartObject.Left + 100 Then
+                If e.X < 100 Then
                     ' Fallback bands of 100 pixels: the left edge zooms Y, the right edge zooms Y
                     ' only when the Y2 axis has a title, and the bottom edge zooms X.
                     axisMode = "Y"
@@ -261,7 +261,7 @@ Partial Friend Class GraphForm
 
         'show the generation details in a grid on the information form
         Dim detailsForm As New InfoForm
-        Dim infoText As String() = GenerationDetails.split(vbNewLine)
+        Dim infoText As String() = GenerationDetails.Split(New String() {vbNewLine}, StringSplitOptions.None)
 
         detailsForm.Text = "Graph Data Generation Details"
 
@@ -269,6 +269,7 @@ Partial Friend Class GraphForm
 
         detailsForm.ShowDataWithArray(0, 0, infoText, infoText.Length - 1, True, True)
         detailsForm.ShowDialog()
+        detailsForm.Dispose()
 
     End Sub
 
