@@ -384,6 +384,9 @@ Partial Friend Class GraphForm
             GraphAxisX.ConstantLines.Clear()
 
 
+            If Jseries IsNot Nothing AndAlso GRA_Data.Series.Contains(Jseries) Then
+                GRA_Data.Series.Remove(Jseries)
+            End If
             Jseries = New Series()
 
             Jseries.ChangeView(ViewType.Point)
