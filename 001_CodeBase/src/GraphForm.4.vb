@@ -191,7 +191,6 @@ Partial Friend Class GraphForm
         ElseIf p.Y > bounds.Bottom Then
             p.Y = CInt (bounds.Bottom - 1)
         End If
-        p.Y = CInt (bounds.Bottom)
         Return p
     End Function
 
@@ -323,7 +322,7 @@ Partial Friend Class GraphForm
             Me.tb_GR_SelectGraphData.Enabled = False
 
             Dim tnGraphCurrent As TreeNode = FORMMDI.GraphList.lst_Current.SelectedNode
-            If tnGraphCurrent.Level = 0 Then
+            If tnGraphCurrent IsNot Nothing AndAlso tnGraphCurrent.Level = 0 Then
                 ' A level-0 node's Tag holds the graph group, which receives this form's current
                 ' format.
                 Dim graphGroupCurrent As CGraphGroup = tnGraphCurrent.Tag
