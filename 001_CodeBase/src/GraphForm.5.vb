@@ -316,11 +316,11 @@ Partial Friend Class GraphForm
         Dim arg As Double = pt.NumericalArgument
         Dim val As Double = pt.Values(0)
         If (arg > val) Then
-            low = arg
-            high = val
-        Else
-            low = val
             high = arg
+            low = val
+        Else
+            high = val
+            low = arg
         End If
 
         Dim myStr = FormatAnnotText(GraphAxisX.Title.Text.Trim, _
@@ -376,9 +376,9 @@ Partial Friend Class GraphForm
 
         ' Peaks below the vertical middle of the visible range use 35 or 145 degrees, and the
         ' others use 325 or 215; each pair mirrors about 0 and 180 degrees. The X test compares
-        ' the argument with half the visible span. After a Y recentre the peak sits on the
+        ' the argument with the midpoint of the visible X range. After a Y recentre the peak sits on the
         ' midpoint up to rounding, so the second angle of the pair is normally used.
-        If (pt.NumericalArgument < XVisualRange / 2) Then
+        If (pt.NumericalArgument < (GraphAxisX.VisualRange.MaxValue - XVisualRange / 2)) Then
             If (pt.Values(0) < (GraphAxisY.VisualRange.MaxValue - YVisualRange / 2)) Then
                 rp.Angle = 35
             Else
