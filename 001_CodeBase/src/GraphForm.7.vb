@@ -251,6 +251,7 @@ Partial Class GraphForm
         frmToDock.StartPosition = FormStartPosition.CenterScreen
         ' Modal: returns only after the dialog is closed.
         frmToDock.ShowDialog()
+        frmToDock.Dispose()
     End Sub
 
     Private Sub Timrefresh_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles TimRefresh.Tick
