@@ -669,11 +669,11 @@ Partial Friend Class GraphForm
 				End If
 			Next
 		Else
-			' The axis top is pinned at zero whatever maxMax was computed. -470..-320 ends as
-			' -500..0, and with a count of 4 the spacing is 125.
-			maxVal = CDbl(0)
+			' The axis top is the computed maxMax, which branch #2 sets to zero. -470..-320 ends as
+			' -500..-300, and with a count of 4 the spacing is 50.
+			maxVal = CDbl(maxMax)
 			minVal = CDbl(minMin)
-			maxTick = CDbl(Math.Abs(minMin / maxTick))
+			maxTick = CDbl(Math.Abs((maxMax - minMin) / maxTick))
 		End If
 
 		' Half the major spacing, passed through CommonNumbers.RoundNumber and taken as a positive
