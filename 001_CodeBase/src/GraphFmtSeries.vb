@@ -266,7 +266,7 @@ Public Class GraphFmtSeries
         Next
 
         ' When the index changes, cmbLineStyle_SelectedIndexChanged copies it to every row.
-        cmbLineStyle.SelectedIndex = 1
+        cmbLineStyle.AFTListSetSelectedItem("Solid", True)
         tbLineThick.Value = 2
         lblLineThick.Text = CStr(2)
 

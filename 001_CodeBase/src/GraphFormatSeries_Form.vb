@@ -155,6 +155,8 @@ Friend Class GraphFormatSeries_Form
             currentColors.Add(UC.btnLineColor.BackColor)
         Next
         frmPallete.ShowDialog()
+        frmPallete.Controls.Remove(pnlPalette)
+        frmPallete.Dispose()
 
     End Sub
 
@@ -243,7 +245,7 @@ Friend Class GraphFormatSeries_Form
         Next
         ' Because loading is False, a change of index here raises SelectedIndexChanged, which
         ' copies the style to every row.
-        Me.cmbLineStyle.SelectedIndex = 1
+        Me.cmbLineStyle.AFTListSetSelectedItem("Solid", True)
         Me.tbLineThick.Value = 2
         Me.lblLineThick.Text = 2
     End Sub
