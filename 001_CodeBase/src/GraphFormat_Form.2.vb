@@ -16,7 +16,7 @@ Partial Class GraphFormat_Form
         ' its control unchanged instead of stopping the rest of the fill.
         On Error Resume Next
 
-        If FORMGraphChild.GRA_Data.Diagram Is Nothing Then Exit Sub
+        If FORMGraphChild.GRA_Data.Diagram Is Nothing Then loading = False : Exit Sub
 
         ' Only the first line of a multi-line header is edited, e.g. "Run 1" & vbCrLf & "Set A"
         ' shows as "Run 1".
@@ -147,10 +147,9 @@ Partial Class GraphFormat_Form
         txtMinorY.Text = FORMGraphChild.GraphAxisTickCountGet(Graph_UC.GraphAreaEnum.YAxis)
         txtMajorY.Text = FORMGraphChild.GraphAxisY.NumericScaleOptions.GridSpacing
 
-        ' This checks only the title, not SameYParameterCheck. With a shared parameter and a
-        ' titled right axis, these boxes are filled and txtMinorY2 is re-enabled, while the other
-        ' right-axis controls stay disabled.
-        If FORMGraphChild.GraphAxisY2.Title.Text = "" Then
+        ' This checks the title and SameYParameterCheck. With a shared parameter, these boxes stay
+        ' empty and txtMinorY2 stays disabled, like the other right-axis controls.
+        If FORMGraphChild.GraphAxisY2.Title.Text = "" Or FORMGraphChild.SameYParameterCheck Then
             txtMaxY2.Text = ""
             txtMinY2.Text = ""
             txtMinorY2.Text = ""

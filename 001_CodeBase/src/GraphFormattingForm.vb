@@ -16,7 +16,7 @@ Partial Class GraphFormattingForm
         ' With On Error Resume Next in force, any statement below that throws is skipped and the
         ' next one runs, so that control keeps its previous value. A chart without a diagram exits
         ' here before any control is changed.
-        If FORMGraphChild.GRA_Data.Diagram Is Nothing Then Exit Sub
+        If FORMGraphChild.GRA_Data.Diagram Is Nothing Then loading = False : Exit Sub
 
         'Graph Title
         If FORMGraphChild.GraphHeader.Text.Contains(vbCrLf) = True Then
