@@ -185,6 +185,7 @@ Partial Class GraphForm
                     GraphSetFonts(GraphAreaEnum.YAxis2, New Font(dCom.Font.FontFamily.Name, GraphAxisY2.Title.Font.Size, dCom.Font.Style))
                     GraphSetFonts(GraphAreaEnum.Legend, New Font(dCom.Font.FontFamily.Name, GRA_Data.Legend.Font.Size, dCom.Font.Style))
                 End If
+                dCom.Dispose()
 
             ' These commands have no action here, but they still reach the refresh steps after
             ' the Select.

@@ -129,7 +129,7 @@ Partial Friend Class GraphFormattingForm
     End Sub
 
     Private Sub cmdFont_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdFont.Click
-        Dim FD As New FontDialog
+        Using FD As New FontDialog
         FD.Font = lblFont.Font
 
         FD.AllowVectorFonts = False
@@ -165,6 +165,7 @@ Partial Friend Class GraphFormattingForm
             ' before that point keep their new values.
             MsgBox("Could not set Font Style for Graph", MsgBoxStyle.OkOnly, AFTAppName)
         End Try
+        End Using
     End Sub
 
 
@@ -249,11 +250,17 @@ Partial Friend Class GraphFormattingForm
         ' highlight colour.
         If FORMGraph.GraphGraphset.Name = "" Then
 
-            e.Graphics.FillRectangle(New SolidBrush(GraphHighlightcolorEditNew), 5, 5, obox.Width + 6, obox.Height + 6)
+            Using br As New SolidBrush(GraphHighlightcolorEditNew)
+                e.Graphics.FillRectangle(br, 5, 5, obox.Width + 6, obox.Height + 6)
+            End Using
         ElseIf FORMGraph.GraphGraphset.ChangedFormat Then
-            e.Graphics.FillRectangle(New SolidBrush(GraphHighlightcolorEdit), 5, 5, obox.Width + 6, obox.Height + 6)
+            Using br As New SolidBrush(GraphHighlightcolorEdit)
+                e.Graphics.FillRectangle(br, 5, 5, obox.Width + 6, obox.Height + 6)
+            End Using
         Else
-            e.Graphics.FillRectangle(New SolidBrush(GraphHighlightcolor), 5, 5, obox.Width + 6, obox.Height + 6)
+            Using br As New SolidBrush(GraphHighlightcolor)
+                e.Graphics.FillRectangle(br, 5, 5, obox.Width + 6, obox.Height + 6)
+            End Using
         End If
 
     End Sub
