@@ -155,7 +155,7 @@ Partial Class GraphFormattingForm
 
         txtMinorY.Text = FORMGraphChild.GraphAxisTickCountGet(GraphForm.GraphAreaEnum.YAxis)
         txtMajorY.Text = Math.Round(FORMGraphChild.GraphAxisY.NumericScaleOptions.GridSpacing, 4)
-        If FORMGraphChild.GraphAxisY2.Title.Text = "" Then
+        If FORMGraphChild.GraphAxisY2.Title.Text = "" Or FORMGraphChild.SameYParameterCheck = True Then
             txtMaxY2.Text = "" : txtMinY2.Text = ""
             txtMinorY2.Text = "" : txtMajorY2.Text = ""
             txtMinorY2.Enabled = False
