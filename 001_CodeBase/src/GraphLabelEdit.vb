@@ -17,6 +17,7 @@ Public Class GraphLabelEdit
     Dim OldBackColor As System.Drawing.Color
     Dim OldForeColor As System.Drawing.Color
     Dim OldConnectorStyle As AnnotationConnectorStyle
+    Dim OldShapeKind As ShapeKind
     Dim CurrentFont As Font
     ''' <summary>
     ''' False while LoadLabel fills the controls, so their change events do not write partial values
@@ -41,6 +42,7 @@ Public Class GraphLabelEdit
         OldBackColor = CurrentLabel.BackColor
         OldForeColor = CurrentLabel.TextColor
         OldConnectorStyle = CurrentLabel.ConnectorStyle
+        OldShapeKind = CurrentLabel.ShapeKind
         ' A new annotation is removed on Cancel, so Delete is not offered for it.
         If Me.IsNew = True Then
             cmdDelete.Visible = False
@@ -119,6 +121,7 @@ Public Class GraphLabelEdit
             CurrentLabel.TextColor = OldForeColor
             CurrentLabel.TextAlignment = OldTextAlign
             CurrentLabel.ConnectorStyle = OldConnectorStyle
+            CurrentLabel.ShapeKind = OldShapeKind
         Catch ex As Exception
         End Try
         ' Cleared so the control updates in LoadLabel do not fire back into the label.
