@@ -37,7 +37,7 @@ Friend Class GraphListUC
         Dim gNode As TreeNode
         Dim nodeadded As Boolean
         Dim i, tmp As Integer
-        Dim tmpGroups As New SortedList(Of String, TreeNode)
+        Dim tmpGroups As New SortedList(Of String, TreeNode)(StringComparer.Ordinal)
 
         lst_Current.Nodes.Clear()
         lst_Current.ImageList = GraphIcons
@@ -51,10 +51,8 @@ Friend Class GraphListUC
             nNode.ImageIndex = 11
             nNode.SelectedImageIndex = 11
             nNode.Tag = nItem
-            ' Folders are ordered by the string Index & Name, not by the number. Index 10 name "B"
-            ' gives "10B", which sorts before "2A". Index 1 with name "1A" and Index 11 with name
-            ' "A" both give "11A", and SortedList.Add throws on that duplicate key.
-            tmpGroups.Add(nItem.Index & nItem.Name, nNode)
+            ' Folders are ordered by Index, padded to ten digits, and then by Name after a tab.
+            tmpGroups.Add(nItem.Index.ToString("D10") & vbTab & nItem.Name, nNode)
         Next
 
         tmpHash = New Hashtable
@@ -73,6 +71,7 @@ Friend Class GraphListUC
             gNode.SelectedImageIndex = gSet.GraphType
 
             'Add handler to listen for property changes
+            RemoveHandler gSet.PropertiesChanged, AddressOf PropsChanged
             AddHandler gSet.PropertiesChanged, AddressOf PropsChanged
 
             ' A graph set whose Group matches no folder falls back to the default folder. That
@@ -1064,15 +1063,18 @@ Friend Class GraphListUC
         If lst_Current.SelectedNode.Level = 1 Then
             'graph found
             GraphProcessStart(True)
+            Try
 
             Dim pgd As New AFTDiagram
             Dim tmpCancelForm As New CancelForm
             Dim tmpLeft As Integer = 10
             Dim tmpTop As Integer = 10
-            Dim instance As String
+            Dim instance As String = FORMGraph.GraphGraphset.Name
 
             Application.DoEvents()
 
+            ' A temporary tab receives the graph, so the graph open in the active tab is kept.
+            FormGraphTabber.AddNewGraph(Nothing, Nothing, True)
             FORMGraphData.DataGraphSet = New CGraphSet(CType(lst_Current.SelectedNode.Tag, CGraphSet))
             FORMGraphData.GraphParamsLoad(FORMGraphData.DataGraphSet.GetProperties)
             FORMGraphData.ShowGraph(lst_Current.SelectedNode.Text)
@@ -1096,22 +1098,24 @@ Friend Class GraphListUC
             'reactivate the active tab
             If instance <> "" Then FormGraphTabber.ActiveTabSet(instance)
 
+            Finally
             FORMGraphData.Visible = True
             GraphProcessEnd(True, False)
+            End Try
         Else
             GraphProcessStart(True)
             FORMGraphData.Visible = False
             'Use tiler to print all of the graph sets
 
             Dim tmpdoc As DevExpress.XtraBars.Docking2010.Views.BaseDocument
+            Dim tmpCancelForm As New CancelForm
+            Dim instance As String = FORMGraph.GraphGraphset.Name
             tmpdoc = FormGraphTabber.AddNewGraph(Nothing, Nothing, True)
 
             Try
                 Dim pgd As New AFTDiagram
-                Dim tmpCancelForm As New CancelForm
                 Dim tmpLeft As Integer = 10
                 Dim tmpTop As Integer = 10
-                Dim instance As String
                 Dim count As Integer = 1
 
                 tmpCancelForm.ShowGenericMessage("Print Preview All Graphs", "Generating Graphs...", True)
@@ -1157,7 +1161,10 @@ Friend Class GraphListUC
                 If instance <> "" Then FormGraphTabber.ActiveTabSet(instance)
 
             Catch ex As Exception
-
+                tmpCancelForm.Close()
+                FormGraphTabber.TabbedView1.Controller.Close(tmpdoc)
+                FormGraphTabber.SetTabStyles()
+                MsgBox(ex.Message, , AFTAppName)
             End Try
 
 
@@ -1179,8 +1186,9 @@ Friend Class GraphListUC
         ' A temporary tab receives each graph in turn and is closed at the end.
         tmpdoc = FormGraphTabber.AddNewGraph(Nothing, Nothing, True)
         Dim tmpstr As String = ""
+        Dim tmpCancelForm As New CancelForm
+        Dim exportError As Exception = Nothing
         Try
-            Dim tmpCancelForm As New CancelForm
             Dim tmpLeft As Integer = 10
             Dim tmpTop As Integer = 10
             Dim count As Integer = 1
@@ -1232,7 +1240,8 @@ Friend Class GraphListUC
 
 
         Catch ex As Exception
-
+            tmpCancelForm.Close()
+            exportError = ex
         End Try
 
         ' These run after the Try, so the temporary tab is closed and the UI re-enabled even when
@@ -1242,6 +1251,7 @@ Friend Class GraphListUC
         FORMGraphData.Visible = True
 
         GraphProcessEnd(True, False)
+        If exportError IsNot Nothing Then Throw New Exception(exportError.Message, exportError)
 
 
     End Sub
@@ -1643,6 +1653,8 @@ Friend Class GraphListUC
             Exit Sub
         End If
 
+        ' Paths below that skip GraphProcessStart still have End restore the current guide setting.
+        prevAutoShowGuide = COMPDATA.GuideSettings.AutoShowGraphGuide
         Try
 
             If lst_Current.SelectedNode.Level = 1 Then
@@ -1811,11 +1823,13 @@ Friend Class GraphListUC
                 ' only act on it after a nonempty name is returned.
                 MakeMultiScenario = .chkOption.Checked
                 If result <> Windows.Forms.DialogResult.OK Then
+                    .Dispose()
                     Return ""
                 End If
 
                 newname = Trim(.TXT_Name.Text)
                 .Close()
+                .Dispose()
             End With
         Else
             newname = suggestname
@@ -2420,23 +2434,26 @@ Friend Class GraphListUC
         ' outline in the highlight colour. The outline starts 19 pixels left of the text so it
         ' also surrounds the icon.
         If backcolor.Equals(GraphHighlightcolor) Or backcolor.Equals(GraphHighlightcolorEdit) Or backcolor.Equals(Color.Green) Then
-            e.Graphics.FillRectangle(New SolidBrush(Color.White), e.Node.Bounds.Left, e.Node.Bounds.Top, r.Width, e.Bounds.Height)
+            e.Graphics.FillRectangle(Brushes.White, e.Node.Bounds.Left, e.Node.Bounds.Top, r.Width, e.Bounds.Height)
 
             Dim p As Pen = New Pen(backcolor, 2)
 
 
             e.Graphics.DrawRectangle(p, e.Node.Bounds.Left - 19, e.Node.Bounds.Top + 1, r.Width + 19, e.Bounds.Height - 2)
+            p.Dispose()
             'Draw text
-            e.Graphics.DrawString(e.Node.Text, lst_Current.Font, New SolidBrush(Color.Black), e.Node.Bounds.Left, e.Node.Bounds.Top + 2)
+            e.Graphics.DrawString(e.Node.Text, lst_Current.Font, Brushes.Black, e.Node.Bounds.Left, e.Node.Bounds.Top + 2)
             'Draw Scenario Name
-            If scenarioname <> "" Then e.Graphics.DrawString(scenarioname, lst_Current.Font, New SolidBrush(Color.Firebrick), e.Node.Bounds.Left + r1.Width, e.Node.Bounds.Top + 2)
+            If scenarioname <> "" Then e.Graphics.DrawString(scenarioname, lst_Current.Font, Brushes.Firebrick, e.Node.Bounds.Left + r1.Width, e.Node.Bounds.Top + 2)
 
         Else
-            e.Graphics.FillRectangle(New SolidBrush(backcolor), e.Node.Bounds.Left, e.Node.Bounds.Top, r.Width, e.Bounds.Height)
-            'Draw text
-            e.Graphics.DrawString(e.Node.Text, lst_Current.Font, New SolidBrush(forecolor), e.Node.Bounds.Left, e.Node.Bounds.Top + 2)
-            'Draw Scenario Name
-            If scenarioname <> "" Then e.Graphics.DrawString(scenarioname, lst_Current.Font, New SolidBrush(tooltipcolor), e.Node.Bounds.Left + r1.Width, e.Node.Bounds.Top + 2)
+            Using backBrush As New SolidBrush(backcolor), foreBrush As New SolidBrush(forecolor), tipBrush As New SolidBrush(tooltipcolor)
+                e.Graphics.FillRectangle(backBrush, e.Node.Bounds.Left, e.Node.Bounds.Top, r.Width, e.Bounds.Height)
+                'Draw text
+                e.Graphics.DrawString(e.Node.Text, lst_Current.Font, foreBrush, e.Node.Bounds.Left, e.Node.Bounds.Top + 2)
+                'Draw Scenario Name
+                If scenarioname <> "" Then e.Graphics.DrawString(scenarioname, lst_Current.Font, tipBrush, e.Node.Bounds.Left + r1.Width, e.Node.Bounds.Top + 2)
+            End Using
 
         End If
 
