@@ -154,8 +154,8 @@ Public Class GraphTabber
         Else
             FORMGraphFormatting.reInit()
         End If
-        FORMGraphData.lbl_Stacked.Visible = False
-        FORMGraphFormatting.lblStacked.Tag = False
+        If FORMGraphData IsNot Nothing Then FORMGraphData.lbl_Stacked.Visible = False
+        If FORMGraphFormatting IsNot Nothing Then FORMGraphFormatting.lblStacked.Tag = False
         ' When a second graph in gf's list has a name, the graph counts as stacked. Data editing
         ' is disabled and the stacked labels are set.
         Dim lst = gf.GetGraphs
@@ -165,7 +165,7 @@ Public Class GraphTabber
                 Else
                     FORMGraphData.Enabled = False
                     FORMGraphData.lbl_Stacked.Visible = True
-                    FORMGraphFormatting.lblStacked.Tag = True
+                    If FORMGraphFormatting IsNot Nothing Then FORMGraphFormatting.lblStacked.Tag = True
                 End If
             Else
                 If FORMGraphData Is Nothing Then
@@ -179,8 +179,8 @@ Public Class GraphTabber
                 FORMGraphData.Enabled = True
             End If
         End If
-        FORMGraphData.ResizeMe()
-        FORMGraphFormatting.ResizeMe()
+        If FORMGraphData IsNot Nothing Then FORMGraphData.ResizeMe()
+        If FORMGraphFormatting IsNot Nothing Then FORMGraphFormatting.ResizeMe()
         Dim n As TreeNode = Nothing
         ' The group name takes priority over the graph name for list selection. An unnamed single
         ' graph leaves the selection unchanged.
@@ -602,7 +602,7 @@ Public Class GraphTabber
             For Each doc As DevExpress.XtraBars.Docking2010.Views.Tabbed.Document In TabbedView1.Documents
 
                 If CType(doc.Control, GraphTilerUC).GraphTilerMainUC1.Graph.GraphGraphset.Name = GraphSetName Then Return True
-                If CType(TabbedView1.ActiveDocument.Control, GraphTilerUC).GraphGroup Is Nothing Then
+                If CType(doc.Control, GraphTilerUC).GraphGroup Is Nothing Then
 
                 Else
 
@@ -618,7 +618,7 @@ Public Class GraphTabber
                 If CType(doc.Control, GraphTilerUC).GraphTilerMainUC1.Graph.GraphGraphset.Name = GraphSetName Then
                     Return True
                 End If
-                If CType(TabbedView1.ActiveDocument.Control, GraphTilerUC).GraphGroup Is Nothing Then
+                If CType(doc.Control, GraphTilerUC).GraphGroup Is Nothing Then
 
                 Else
 
