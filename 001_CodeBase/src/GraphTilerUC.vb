@@ -68,7 +68,8 @@ Public Class GraphTilerUC
             If Stack Then
                 gr.Dock = DockStyle.Top
                 gr.docGraphTiler = Me
-                gr.DocPanel = GraphTilerMainUC1.DockPanel1
+                d = GraphTilerMainUC1.DockPanel1
+                gr.DocPanel = d
                 GraphTilerMainUC1.Graph.pnlMultiGraph.Controls.Add(gr)
                 gr.SendToBack()
                 ' Graphs.Count is read before the Add, so the first added graph is DockPanel0, the
@@ -174,7 +175,7 @@ Public Class GraphTilerUC
     End Sub
 
     ''' <summary>
-    ''' Rebuilds every dock panel from Graphs, numbering panels in the order Hashtable enumerates
+    ''' Rebuilds every dock panel from Graphs, placing panels in the order Hashtable enumerates
     ''' it, which is not the order the graphs were added.
     ''' </summary>
     Friend Sub ResetGraphs()
@@ -222,9 +223,7 @@ Public Class GraphTilerUC
 
             d.Text = ""
             d.TabText = ""
-            d.TabText = "DockPanel" & x
-
-            gr.Tag = "DockPanel" & x
+            d.TabText = CStr(gr.Tag)
             d.FloatSize = New Size(400, 300)
             panels.Add(d)
 
@@ -249,7 +248,9 @@ Public Class GraphTilerUC
         Next
         DockManager1.EndUpdate()
         ' gr is the last graph enumerated; its tiler's tab is brought to the front.
-        FormGraphTabber.TabbedView1.ActivateDocument(gr.docGraphTiler)
+        If gr IsNot Nothing Then
+            FormGraphTabber.TabbedView1.ActivateDocument(gr.docGraphTiler)
+        End If
     End Sub
 
     ''' <summary>
@@ -529,7 +530,7 @@ Public Class GraphTilerUC
         Next
 
         For Each dp As DockPanel In Me.DockManager1.Panels
-            Dim gOuter As GraphForm
+            Dim gOuter As GraphForm = Nothing
             ' A panel's graph sits two or three container levels below the panel.
             If TypeOf (dp.Controls(0).Controls(0).Controls(0)) Is GraphForm Then
 
@@ -538,10 +539,12 @@ Public Class GraphTilerUC
                 gOuter = dp.Controls(0).Controls(0)
 
             End If
-            For Each gr As GraphForm In gOuter.GetGraphs()
-                GraphsAndChildren.Add(GraphCounter, gr)
-                GraphCounter += 1
-            Next
+            If gOuter IsNot Nothing Then
+                For Each gr As GraphForm In gOuter.GetGraphs()
+                    GraphsAndChildren.Add(GraphCounter, gr)
+                    GraphCounter += 1
+                Next
+            End If
 
         Next
 
@@ -567,6 +570,9 @@ Public Class GraphTilerUC
 
             End If
         Next
+        If ControllerGraph IsNot Nothing Then
+            RemoveHandler ControllerGraph.AnimationStepped, AddressOf graphAnimated
+        End If
         ControllerGraph = Nothing
 
 
@@ -581,7 +587,12 @@ Public Class GraphTilerUC
                     ControllerGraph = g
                     ControllerGraph.GraphsToAnimate.Clear()
                 ElseIf ControllerGraph.AnimationType = paramValEnum.paramValAnimateOutfile And g.AnimationType = paramValEnum.paramValAnimateSolver Then
-                    ControllerGraph.GraphsToAnimate.Add(ControllerGraph)
+                    g.GraphsToAnimate.Clear()
+                    For Each f As GraphForm In ControllerGraph.GraphsToAnimate
+                        g.GraphsToAnimate.Add(f)
+                    Next
+                    g.GraphsToAnimate.Add(ControllerGraph)
+                    ControllerGraph.GraphsToAnimate.Clear()
                     ControllerGraph = g
                 Else
                     ControllerGraph.GraphsToAnimate.Add(g)

@@ -183,7 +183,7 @@ Friend Class GraphTiler_UC
         Next
         DockManager1.EndUpdate()
         ' g holds the last graph placed in the loop.
-        GlobalDeclarations.FormGraphTabber.TabbedView1.ActivateDocument(g.docGraphTiler)
+        If g IsNot Nothing Then GlobalDeclarations.FormGraphTabber.TabbedView1.ActivateDocument(g.docGraphTiler)
     End Sub
 
     ''' <summary>
@@ -429,7 +429,7 @@ Friend Class GraphTiler_UC
 
         'Add graphs from panels to list
         For Each dp As DockPanel In DockManager1.Panels
-            Dim g As Graph_UC
+            Dim g As Graph_UC = Nothing
             ' A graph is found either two or three levels below the dock panel.
             If TypeOf dp.Controls(0).Controls(0).Controls(0) Is Graph_UC Then
                 g = dp.Controls(0).Controls(0).Controls(0)
@@ -437,10 +437,12 @@ Friend Class GraphTiler_UC
                 g = dp.Controls(0).Controls(0)
             End If
 
-            For Each g2 As Graph_UC In g.GetGraphs
-                GraphsAndChildren.Add(counterAnimate, g2)
-                counterAnimate += 1
-            Next
+            If g IsNot Nothing Then
+                For Each g2 As Graph_UC In g.GetGraphs
+                    GraphsAndChildren.Add(counterAnimate, g2)
+                    counterAnimate += 1
+                Next
+            End If
         Next
 
         'Add graphs to animation and time lists if applicable
@@ -464,6 +466,7 @@ Friend Class GraphTiler_UC
 
         Next
 
+        If ControllerGraph IsNot Nothing Then RemoveHandler ControllerGraph.AnimationStepped, AddressOf graphAnimated
         ControllerGraph = Nothing
 
         If gListAnimate.Count > 0 Then
