@@ -188,6 +188,7 @@ Public Class GraphTilerUC
         ' Batches the panel changes into one layout pass, ended by EndUpdate below.
         DockManager1.BeginUpdate()
         DockManager1.Clear()
+        panels.Clear()
         Dim x As Integer = 0
         Dim gr As GraphForm
 

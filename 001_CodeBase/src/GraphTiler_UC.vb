@@ -33,6 +33,7 @@ Friend Class GraphTiler_UC
                 gr.Dock = DockStyle.Top
                 gr.docGraphTiler = Me
                 gr.DocPanel = GraphTilerMainUC1.DockPanel1
+                newPanel = GraphTilerMainUC1.DockPanel1
                 GraphTilerMainUC1.Graph.pnlMultiGraph.Controls.Add(gr)
                 gr.SendToBack()
                 ' The "DockPanel" & count key is used both as the Tag and as the Graphs key, and
@@ -130,6 +131,7 @@ Friend Class GraphTiler_UC
         ' BeginUpdate and EndUpdate batch the panel rebuild into a single layout pass.
         DockManager1.BeginUpdate()
         DockManager1.Clear()
+        panels.Clear()
         Dim newPanel As DockPanel
         Dim g As Graph_UC
         Dim iCount As Integer
@@ -159,8 +161,7 @@ Friend Class GraphTiler_UC
             End Select
             newPanel.Text = ""
             newPanel.TabText = ""
-            newPanel.TabText = "DockPanel" & iCount
-            g.Tag = "DockPanel" & iCount
+            newPanel.TabText = CStr(g.Tag)
             newPanel.FloatSize = New Size(400, 300)
             panels.Add(newPanel) 'Add to panel list for easy tracking of panels
             newPanel.ControlContainer.Controls.Add(g)
@@ -481,7 +482,12 @@ Friend Class GraphTiler_UC
                     ' not keep insertion order, so the graph first read as the controller depends
                     ' on the key order of gListAnimate.
                     If ControllerGraph.AnimationType = paramValEnum.paramValAnimateOutfile And g.AnimationType = paramValEnum.paramValAnimateSolver Then
-                        ControllerGraph.GraphsToAnimate.Add(ControllerGraph)
+                        g.GraphsToAnimate.Clear()
+                        For Each og As Graph_UC In ControllerGraph.GraphsToAnimate
+                            g.GraphsToAnimate.Add(og)
+                        Next
+                        g.GraphsToAnimate.Add(ControllerGraph)
+                        ControllerGraph.GraphsToAnimate.Clear()
                         ControllerGraph = g
                     Else
                         ControllerGraph.GraphsToAnimate.Add(g)
