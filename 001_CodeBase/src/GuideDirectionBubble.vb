@@ -97,6 +97,8 @@ Public Class GuideDirectionBubble
         ' The text wraps at the label's width; the 1000 height is only an upper bound. For
         ' example, text 30 px high plus a top padding of 12 gives 42.
         Dim PreferredSize As Integer = TextRenderer.MeasureText(Me.lblDesc.Text, Me.lblDesc.Font, ProposedSize, TextFormatFlags.WordBreak).Height + Me.lblDesc.Padding.Top
+        G.Dispose()
+        grfPath.Dispose()
         ' Adding the bottom padding and 12 to that 42 gives a form height of 54.
         Return PreferredSize + Me.lblDesc.Padding.Bottom + 12
 
@@ -112,6 +114,7 @@ Public Class GuideDirectionBubble
         rc.Width -= 1
         rc.Height -= 1
         FillRoundedRectangle(e.Graphics, rc, sb, 5)
+        sb.Dispose()
         DrawRoundedRectangle(e.Graphics, rc, Pens.Black, 5)
     End Sub
     Public Shared Sub FillRoundedRectangle(ByVal graphics As System.Drawing.Graphics, ByVal rectangle As System.Drawing.Rectangle, ByVal brush As System.Drawing.Brush, ByVal radius As Integer)
