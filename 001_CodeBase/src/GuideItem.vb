@@ -39,6 +39,7 @@ Public Class GuideItem
     <System.ComponentModel.Browsable(True)> Public Property GuidePath As Integer = -1
     <System.ComponentModel.Browsable(False)> Friend Property GuidePanel As Panel
     Dim mGuideSelected As Boolean
+    Dim mScaledCaptionFont As Font
     <System.ComponentModel.Browsable(True)> Public Property GuideSelected As Boolean
         Get
             Return mGuideSelected
@@ -398,6 +399,7 @@ Public Class GuideItem
     Friend Function GetCaptionHeight() As Integer
         Dim g As System.Drawing.Graphics = Me.lblCaption.CreateGraphics
         Dim h As Single = g.MeasureString(Me.lblCaption.Text, Me.lblCaption.Font, Me.lblCaption.Width).Height + Me.lblCaption.Padding.Top
+        g.Dispose()
         Dim t As Single = h + Me.pnlBorder.Padding.Top + Me.lblCaption.Padding.Bottom
         Return CInt(t)
 
@@ -485,7 +487,7 @@ Public Class GuideItem
                 Me.imgDown.SizeMode = PictureBoxSizeMode.CenterImage
                 Me.imgLarge.SizeMode = PictureBoxSizeMode.CenterImage
                 Me.lblCaption.Font = Me.GuideOriginalCaptionFont
-                Me.imgCaption.Visible = True
+                Me.imgCaption.Visible = Me.imgCaption.Image IsNot Nothing
 
                 If lblDescription.Text = "" Then
                     Me.lblDescription.Visible = False
@@ -506,7 +508,10 @@ Public Class GuideItem
                 Dim s As Single = Me.GuideOriginalCaptionFont.Size * Me.Width / Me.GuideOriginalWidth
                 ' The font never goes below 8 pt.
                 If s < 8 Then s = 8
-                Me.lblCaption.Font = New Font(Me.GuideOriginalCaptionFont.Name, s)
+                Dim oldFont As Font = mScaledCaptionFont
+                mScaledCaptionFont = New Font(Me.GuideOriginalCaptionFont.Name, s)
+                Me.lblCaption.Font = mScaledCaptionFont
+                If oldFont IsNot Nothing Then oldFont.Dispose()
                 Me.imgLarge.Visible = False
                 Me.imgCaption.Visible = False
                 Me.lblDescription.Visible = False
