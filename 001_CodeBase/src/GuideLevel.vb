@@ -192,7 +192,9 @@ Partial Public Class GuideLevel
         ' gives that height to every tile so the captions line up; for example, heights of 30, 42
         ' and 36 all become 42.
         For Each GI As GuideItem In GuideItems
-            GI.lblCaption.Font = New Font(GI.lblCaption.Font.FontFamily.Name, GuideCaptionFontSize)
+            If GI.lblCaption.Font.Size <> GuideCaptionFontSize OrElse GI.lblCaption.Font.Style <> FontStyle.Regular Then
+                GI.lblCaption.Font = New Font(GI.lblCaption.Font.FontFamily.Name, GuideCaptionFontSize)
+            End If
             If ArrayContains(Paths, gi.GuidePath) Then
                 GI.Visible = True
                 If DockPanelsRight Then
@@ -266,7 +268,9 @@ Partial Public Class GuideLevel
                 DirectCast(GI.Parent.Parent, GuideLevel).lblCaption.Text = item.GuideLevelCaption
 
             End If
-            GI.lblCaption.Font = New Font(GI.lblCaption.Font.FontFamily.Name, GuideCaptionFontSize)
+            If GI.lblCaption.Font.Size <> GuideCaptionFontSize OrElse GI.lblCaption.Font.Style <> FontStyle.Regular Then
+                GI.lblCaption.Font = New Font(GI.lblCaption.Font.FontFamily.Name, GuideCaptionFontSize)
+            End If
             GI.Visible = GetGuideItemVisibility(gi)
             If DockPanelsRight Then
                 GI.SendToBack()
