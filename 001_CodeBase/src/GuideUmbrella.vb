@@ -38,12 +38,14 @@ Public Class GuideUmbrella
             If GuideOriginalFont Is Nothing Or GuideOriginalWidth = 0 Then
                 Exit Sub
             End If
+            Dim previousFont As Font = lblCaption.Font
             If Me.Width = GuideOriginalWidth Then
                 lblCaption.Font = GuideOriginalFont
             Else
                 lblCaption.Font = New Font(GuideOriginalFont.Name, (GuideOriginalFont.Size * Me.Width / GuideOriginalWidth))
 
             End If
+            If previousFont IsNot Nothing AndAlso previousFont IsNot GuideOriginalFont AndAlso previousFont IsNot lblCaption.Font Then previousFont.Dispose()
         Catch ex As Exception
 
         End Try
