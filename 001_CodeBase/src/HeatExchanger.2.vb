@@ -162,7 +162,7 @@ Partial Friend Class HeatExchanger
                     GridCol = 0 : GridHead = 115
                     GridStr = AddCheckBoxGridRow(GEGrid, GridField, GridValue, GridCol, GridHead, "", False, "")
                 Case 3
-                    GridField = "Base Diameter" : GridValue = ToSTR(mvarBaseAreaValue) & " " & GetCustomDisplayUnit(unittypesenum.area_Renamed, mvarBaseAreaUnits)
+                    GridField = "Base Diameter" : GridValue = ToSTR(mvarBaseAreaValue) & " " & GetCustomDisplayUnit(unittypesenum.Length_Renamed, mvarBaseAreaUnits)
                     GridCol = 0 : GridHead = 115
                     GridStr = AddCheckBoxGridRow(GEGrid, GridField, GridValue, GridCol, GridHead, "", False, "")
                 Case 4

@@ -125,11 +125,11 @@ Partial Friend Class HeatExchanger
 			Case 115 'Base Area Type and Value
 				With Me
 					Select Case .mvarBaseAreaType
-						' Types 2 and 3 both show the stored area with its unit.
+						' Type 2 shows the stored area and type 3 the stored diameter, each with its unit.
 						Case 2
 							ClipSB.Append(vbTab & ToSTR(.mvarBaseAreaValue) & vbTab & GetCustomDisplayUnit(1, .mvarBaseAreaUnits).Trim)
 						Case 3
-							ClipSB.Append(vbTab & ToSTR(.mvarBaseAreaValue) & vbTab & GetCustomDisplayUnit(1, .mvarBaseAreaUnits).Trim)
+							ClipSB.Append(vbTab & ToSTR(.mvarBaseAreaValue) & vbTab & GetCustomDisplayUnit(10, .mvarBaseAreaUnits).Trim)
 						Case 0
 							' The pipe choices carry no value, so the trailing tab leaves the unit
 							' cell empty.
@@ -456,7 +456,7 @@ Partial Friend Class HeatExchanger
 						Case 2
 							Return ToSTR(.mvarBaseAreaValue) & " " & GetCustomDisplayUnit(1, .mvarBaseAreaUnits).Trim
 						Case 3
-							Return ToSTR(.mvarBaseAreaValue) & " " & GetCustomDisplayUnit(1, .mvarBaseAreaUnits).Trim
+							Return ToSTR(.mvarBaseAreaValue) & " " & GetCustomDisplayUnit(10, .mvarBaseAreaUnits).Trim
 						Case 0
 							Return "Upstream Pipe"
 						Case 1
