@@ -267,8 +267,8 @@ Partial Friend Class HeatExchanger
 				End If
 			Case 135 'Pct Dep Values
 				If ShowTransientFeatures() Then
-					' Zero means Yes here; any other value shows No.
-					If PctDependentValues = 0 Then	'yes
+					' Any nonzero value means Yes here; zero shows No.
+					If PctDependentValues <> 0 Then	'yes
 						ClipSB.Append(vbTab & "Yes")
 					Else
 						ClipSB.Append(vbTab & "No")
@@ -276,13 +276,17 @@ Partial Friend Class HeatExchanger
 				End If				
 			Case 136 'Transient Special Conditions
 				If ShowTransientFeatures() Then
-					' Only 0 and 1 write a cell here. Any other value appends nothing, though
-					' GetMDParameterValue gives 2 and -1 labels.
+					' 0, 1, 2 and -1 write a cell here, with the labels GetMDParameterValue
+					' gives. Any other value appends nothing.
 					Select Case TransientSpecialCondition
 						Case 0 'None
 							ClipSB.Append(vbTab & "None")
 						Case 1 'Ignore Transient
 							ClipSB.Append(vbTab & "Ignore Transient")
+						Case 2 'Infinite Pipe
+							ClipSB.Append(vbTab & "Infinite Pipe")
+						Case -1
+							ClipSB.Append(vbTab & "N/A")
 					End Select
 				End If
 			Case 137 'Repeat Transient ?
@@ -713,7 +717,7 @@ Partial Friend Class HeatExchanger
 				End If
 			Case 135 'Pct Dep Values
 				If ShowTransientFeatures() Then
-					If PctDependentValues = 0 Then	'yes
+					If PctDependentValues <> 0 Then	'yes
 						Return "Yes"
 					Else
 						Return "No"
