@@ -248,9 +248,9 @@ Partial Friend Class HeatExchanger
 
         NullValue = "Unspecified"
 
-        ' ReDim (20) gives indices 0 to 20. LineCount is always incremented before a slot is
-        ' written, so popup lines occupy 1 to 20 and slot 0 stays empty.
-        MaxNum = 20
+        ' ReDim (21) gives indices 0 to 21. LineCount is always incremented before a slot is
+        ' written, so popup lines occupy 1 to 21 and slot 0 stays empty.
+        MaxNum = 21
         ReDim PopupStrings(MaxNum)
         ReDim PopupCodes(MaxNum)
         LineCount = 0
@@ -322,7 +322,7 @@ Partial Friend Class HeatExchanger
                 Case 2
                     PopupStrings(LineCount) = "Base Area= " & CommonStrings.ToSTR(mvarBaseAreaValue) & " " & GetCustomDisplayUnit(CommonStructures.UnitFamily.eArea, mvarBaseAreaUnits)
                 Case 3
-                    PopupStrings(LineCount) = "Base Diameter= " & CommonStrings.ToSTR(mvarBaseAreaValue) & " " & GetCustomDisplayUnit(CommonStructures.UnitFamily.eArea, mvarBaseAreaUnits)
+                    PopupStrings(LineCount) = "Base Diameter= " & CommonStrings.ToSTR(mvarBaseAreaValue) & " " & GetCustomDisplayUnit(CommonStructures.UnitFamily.eLength, mvarBaseAreaUnits)
                 Case 0
                     If TypeFlag = 2 Then PopupStrings(LineCount) = "Base Area= Upstream Pipe Area"
                 Case 1
@@ -612,7 +612,7 @@ Partial Friend Class HeatExchanger
                 End Select
             End If
         End If
-        ' The returned array always has 21 slots, so callers must use this count, not the array
+        ' The returned array always has 22 slots, so callers must use this count, not the array
         ' length, to know how many lines were filled.
         NumJctTypePopUpLines = LineCount
         FillJctTypePopUp = PopupStrings
