@@ -608,6 +608,7 @@ Partial Class HeatExchanger
                         If TransientEventSimpleList.Item(ThisEvent).Data.EventOperator = operatorEnum.operatorEqualTo Then
                             TestFlag = False
                             mvarPropDefStatus(mvarNumPropDefs) = Required.RequiredDataRequired
+                            Exit For
                         Else
                             mvarPropDefStatus(mvarNumPropDefs) = Required.RequiredDataOK
                         End If
@@ -627,6 +628,7 @@ Partial Class HeatExchanger
                         If TransientEventSimpleList.Item(ThisEvent).Data.EventOperator = operatorEnum.operatorEqualTo Then
                             TestFlag = False
                             mvarPropDefStatus(mvarNumPropDefs) = Required.RequiredDataRequired
+                            Exit For
                         Else
                             mvarPropDefStatus(mvarNumPropDefs) = Required.RequiredDataOK
                         End If
