@@ -502,10 +502,10 @@ Partial Friend Class HexForm
             OPT_Loss_ResistanceCurve.Top = OPT_Loss_ResistanceCurve.Top - NewLeft
             BTN_Constants.Top = BTN_Constants.Top - NewLeft
             FRM_LossModel.Height = FRM_LossModel.Height - NewLeft
-            ' This uses a gap of 8 where the layout above uses 6, and TXT_BaseArea is now aligned
-            ' to the frame's top, not its bottom.
+            ' This uses a gap of 8 where the layout above uses 6, and TXT_BaseArea stays aligned
+            ' to the frame's bottom.
             FRM_BaseAreaType.Top = FRM_LossModel.Top + FRM_LossModel.Height + 8
-            TXT_BaseArea.Top = FRM_BaseAreaType.Top
+            TXT_BaseArea.Top = (FRM_BaseAreaType.Top + FRM_BaseAreaType.Height) - TXT_BaseArea.Height
             CHK_HeatTransferSecondary.Visible = False
             CMB_HeatTransferSecondary.Visible = False
             TAB_DesignAlerts.TabVisible = False
