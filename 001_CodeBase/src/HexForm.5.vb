@@ -383,12 +383,14 @@ EventExitSub:
                     TempRawDataObj = Nothing
                 End If
             End With
+            NewForm.Dispose()
             Exit Sub
         End If
 
         ' Steps run in this order: take the data from the fit form, rearrange the loss controls,
         ' redraw the curve, then show the graph tab.
         NewForm.XferJctDataFromForm(Me)
+        NewForm.Dispose()
 
         LossControlArrangement(Me, 1)
 

@@ -267,10 +267,12 @@ Partial Friend Class HexForm
                     TempHeatRawDataObj = Nothing
                 End If
             End With
+            DotFrm.Dispose()
             Exit Sub
         End If
         ' Values move from the dialog to this form only after OK.
         DotFrm.XferHexHeatRateDataFromForm(Me)
+        DotFrm.Dispose()
         DotFrm = Nothing
         LossControlArrangement(Me, 1)
         DisplaySpecWinHeatRateCurveData(0)
