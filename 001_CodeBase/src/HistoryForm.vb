@@ -69,7 +69,9 @@ Friend Class HistoryForm
 				
 			Next j
 			
-			.Row = 1
+			If .Rows > 1 Then
+				.Row = 1
+			End If
 			.Col = 1
 			
 			.Visible = True
@@ -98,6 +100,7 @@ Friend Class HistoryForm
 		
 		' Output mode replaces any existing file in the current directory.
 		FileOpen(File_Number, "History.txt", OpenMode.Output)
+		Try
 		
 		With GRD_History
 			
@@ -122,14 +125,19 @@ Friend Class HistoryForm
 				
 			Next J
 			
-			.Row = 1
+			If .Rows > 1 Then
+				.Row = 1
+			End If
 			.Col = 1
 			
 			.Visible = True
 			
 		End With
 		
-		FileClose(File_Number)
+		Finally
+			GRD_History.Visible = True
+			FileClose(File_Number)
+		End Try
 		
 		STR = ""
 		
