@@ -338,8 +338,9 @@ ReadError:
         Call ResetVRSettings(LocalOutputUDT)
 
         FoundItem = 0
+        ErrInfo = ""
         Call BuildVRControlData(-1, LocalOutputUDT, "", ErrInfo)
-        If ((Len(ErrInfo) > 0) And FoundItem) Then GoTo ReadError
+        If Len(ErrInfo) > 0 Then GoTo ReadError
 
         FileClose(FileNum)
 
