@@ -40,6 +40,7 @@ Partial Module IOFILES
         ' FreeFile returns the same number until that number is opened, so each FileOpen must come
         ' before the next FreeFile call. Linecount is the temp file being written and
         ' TempLinecount reads the INI file.
+        On Error GoTo ErrorTrap
         FileOpen(Linecount, Tempfilename, OpenMode.Output)
         TempLinecount = FreeFile()
         ' Shared mode lets other readers keep the INI file open while it is scanned.
@@ -57,9 +58,9 @@ Partial Module IOFILES
             PrintLine(Linecount, Datastring)
         Loop
 
-        ' Reaching end of file here means the header was not found, so a new section is appended
+        ' When the header was not found, a new section is appended
         ' at the end after a blank line.
-        If EOF(TempLinecount) Then
+        If Datastring <> "[Database Connections]" Then
             'INI file has no analyst preferences
             PrintLine(Linecount, " ")
             PrintLine(Linecount, "[Database Connections]")
@@ -79,9 +80,9 @@ Partial Module IOFILES
             Datastring = LineInput(TempLinecount)
         Loop
 
-        ' At end of file the replaced section was the last one, so nothing remains to copy.
+        ' If no header ended the skip, the replaced section was the last one, so nothing remains to copy.
         ' Otherwise the header that ended the skip is written before the rest.
-        If Not EOF(TempLinecount) Then
+        If Left(Datastring, 1) = "[" Then
             'print out the next line in the INI file since it was a [sectionname]
             PrintLine(Linecount, Datastring)
             Datastring = ""
@@ -104,6 +105,7 @@ Partial Module IOFILES
         Exit Sub
 
 
+ErrorTrap:
         'Error trapping
         FileClose(TempLinecount)
         If Err.Number = 53 Then 'this means that the file did not exist
@@ -246,6 +248,7 @@ Partial Module IOFILES
 
         'Find out next free filenumber for both files
         Linecount = FreeFile()
+        On Error GoTo ErrorTrap
         FileOpen(Linecount, Tempfilename, OpenMode.Output)
         TempLinecount = FreeFile()
         FileOpen(TempLinecount, INI_FileName, OpenMode.Input, OpenAccess.Default, OpenShare.Shared)
@@ -259,7 +262,7 @@ Partial Module IOFILES
             PrintLine(Linecount, LineString)
         Loop
 
-        If EOF(TempLinecount) Then
+        If LineString <> "[Annotation Defaults]" Then
             'INI file has no analyst preferences
             PrintLine(Linecount, " ")
             PrintLine(Linecount, "[Annotation Defaults]")
@@ -276,7 +279,7 @@ Partial Module IOFILES
             LineString = LineInput(TempLinecount)
         Loop
 
-        If Not EOF(TempLinecount) Then
+        If Left(LineString, 1) = "[" Then
             'print out the next line in the INI file since it was a [sectionname]
             PrintLine(Linecount, LineString)
             LineString = ""
@@ -296,6 +299,7 @@ Partial Module IOFILES
         Exit Sub
 
 
+ErrorTrap:
         'Error trapping
         FileClose(TempLinecount)
         If Err.Number = 53 Then 'this means that the file did not exist
@@ -346,6 +350,7 @@ Partial Module IOFILES
 
         'Find out next free filenumber for both files
         Linecount = FreeFile()
+        On Error GoTo ErrorTrap
         FileOpen(Linecount, Tempfilename, OpenMode.Output)
         TempLinecount = FreeFile()
         FileOpen(TempLinecount, INI_FileName, OpenMode.Input, OpenAccess.Default, OpenShare.Shared)
@@ -359,7 +364,7 @@ Partial Module IOFILES
             PrintLine(Linecount, Datastring)
         Loop
 
-        If EOF(TempLinecount) Then
+        If Datastring <> "[Language Preferences]" Then
             'INI file has no analyst preferences
             PrintLine(Linecount, " ")
             PrintLine(Linecount, "[Language Preferences]")
@@ -377,7 +382,7 @@ Partial Module IOFILES
             Datastring = LineInput(TempLinecount)
         Loop
 
-        If Not EOF(TempLinecount) Then
+        If Left(Datastring, 1) = "[" Then
             'print out the next line in the INI file since it was a [sectionname]
             PrintLine(Linecount, Datastring)
             Datastring = ""
@@ -397,6 +402,7 @@ Partial Module IOFILES
         Exit Sub
 
 
+ErrorTrap:
         'Error trapping
         FileClose(TempLinecount)
         If Err.Number = 53 Then 'this means that the file did not exist
