@@ -52,8 +52,8 @@ Partial Module IOFILES
                 'Loop until we've come to the general preferences, or until we've reached the end of the file
             Loop
 
-            'if we reached the end of the file, the general preferences info isn't present
-            If EOF(Fileread) = True Then
+            'if the header was not found, the general preferences info isn't present
+            If templine <> "[General Preferences]" Then
                 'spew a line to the temp file
                 PrintLine(Filewritten, " ")
                 PrintLine(Filewritten, "[General Preferences]")
@@ -125,7 +125,7 @@ Partial Module IOFILES
             Loop
 
             'Write out everything after this line
-            If EOF(Fileread) = False Then
+            If Microsoft.VisualBasic.Left(templine, 1) = "[" Then
                 'write to the file
                 PrintLine(Filewritten, templine)
                 'read to the end of the file
@@ -213,8 +213,8 @@ Partial Module IOFILES
                 'Loop until we've come to the guide settings, or until we've reached the end of the file
             Loop
 
-            'if we reached the end of the file, the guide settings info isn't present
-            If EOF(Fileread) = True Then
+            'if the header was not found, the guide settings info isn't present
+            If templine <> "[Guide Settings]" Then
                 'spew a line to the temp file
                 PrintLine(Filewritteed, " ")
 
@@ -242,7 +242,7 @@ Partial Module IOFILES
             Loop
 
             'Write out everything after this line
-            If EOF(Fileread) = False Then
+            If Microsoft.VisualBasic.Left(templine, 1) = "[" Then
                 'write to the file
                 PrintLine(Filewritteed, templine)
                 'read to the end of the file
@@ -290,8 +290,8 @@ Partial Module IOFILES
     End Sub
 
     ''' <summary>
-    ''' This writer has no Try block, so any file error here reaches the caller instead of a message
-    ''' box.
+    ''' This writer has no Try block; an On Error handler shows a message box for file errors
+    ''' instead.
     ''' </summary>
     Public Sub Write_INI_Lastfiles()
         Dim Filewritteed As Integer
@@ -300,6 +300,7 @@ Partial Module IOFILES
         Dim templine As String 'a single line of the initialization file read in
         Dim i As Integer 'array index
         Dim tempfilename As String
+        On Error GoTo ErrorHandler
         ' Open a temp file to write out the information
         tempfilename = GetTempFileName(CPathObj.pathtypeEnum.pathtypeINIFile)
         Filewritteed = FreeFile()
@@ -320,8 +321,8 @@ Partial Module IOFILES
             'Loop until we've come to the last files, or until we've reached the end of the file
         Loop
 
-        'if we reached the end of the file, the last files info isn't present
-        If EOF(Fileread) = True Then
+        'if the header was not found, the last files info isn't present
+        If templine <> "[Last Files]" Then
             'spew a line to the temp file
             PrintLine(Filewritteed, " ")
 
@@ -347,7 +348,7 @@ Partial Module IOFILES
         Loop
 
         'Write out everything after this line
-        If EOF(Fileread) = False Then
+        If Microsoft.VisualBasic.Left(templine, 1) = "[" Then
             'write to the file
             PrintLine(Filewritteed, templine)
             'read to the end of the file
@@ -374,12 +375,13 @@ Partial Module IOFILES
 
 
         Exit Sub
+ErrorHandler:
         FileClose(Fileread)
 
         If Err.Number = 53 Then
             FileOpen(Fileread, INI_FileName, OpenMode.Output)
             FileClose(Fileread)
-            Resume Next
+            Resume
         End If
 
         'display an error
