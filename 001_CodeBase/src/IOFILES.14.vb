@@ -42,6 +42,10 @@ RetryLoop:
             FileOpen(InFileNum, INI_FileName, OpenMode.Input, , OpenShare.Shared)
         Catch exFNF As System.IO.FileNotFoundException When Not NumTries > 1
             FileClose(InFileNum)
+            FileClose(OutFileNum)
+            If FileExists(OutFileName) Then
+                Kill(OutFileName)
+            End If
             ' Opening for Output creates an empty settings file, so the retry can open it for
             ' input and the section gets appended.
             FileOpen(InFileNum, INI_FileName, OpenMode.Output)
@@ -75,8 +79,8 @@ RetryLoop:
                 PrintLine(OutFileNum, Line)
             Loop
             'At this point, the line has been found or we are at the end of the database
-            If (EOF(InFileNum)) Then
-                ' When the input has run out, a blank line and a new header are added at the end
+            If Line <> "[Recent Fluids]" Then
+                ' When the header was not found, a blank line and a new header are added at the end
                 ' of the copy.
                 PrintLine(OutFileNum, " ")
                 PrintLine(OutFileNum, "[Recent Fluids]")
@@ -108,7 +112,7 @@ RetryLoop:
             Do Until Left(Line, 1) = "[" Or EOF(InFileNum)
                 Line = LineInput(InFileNum)
             Loop
-            If Not EOF(InFileNum) Then
+            If Left(Line, 1) = "[" Then
                 ' The header that ended the skip is copied untrimmed, and every line after it is
                 ' trimmed.
                 PrintLine(OutFileNum, Line)
@@ -153,8 +157,8 @@ RetryLoop:
 
     ''' <summary>
     ''' Replaces the fluid-model preferences section the same way as the recent-fluids list.
-    ''' SaveMDPref writes the body. Errors raised in this method are not caught here and reach the
-    ''' caller.
+    ''' SaveMDPref writes the body. Errors raised in this method are handled and reported here, and
+    ''' the update is not made.
     ''' </summary>
     Public Sub Write_INI_MDPref()
         Dim LineNum As Integer
@@ -167,6 +171,7 @@ RetryLoop:
         Dim MsgString As String
         Dim PathObjtype As CPathObj.pathtypeEnum
 
+        On Error GoTo ErrorHandler
 
         PathObjtype = CPathObj.pathtypeEnum.pathtypeINIFile
         OutFileName = GetTempFileName(PathObjtype)
@@ -185,7 +190,7 @@ RetryLoop:
             PrintLine(OutFileNum, Line)
         Loop
         'At this point, the line has been found or we are at the end of the database
-        If (EOF(InFileNum)) Then
+        If ToUpperAFT(Line) <> SectionHeader Then
             PrintLine(OutFileNum, " ")
             PrintLine(OutFileNum, SectionHeader)
         End If
@@ -198,7 +203,7 @@ RetryLoop:
         Do Until Left(Line, 1) = "[" Or EOF(InFileNum)
             Line = LineInput(InFileNum)
         Loop
-        If Not EOF(InFileNum) Then
+        If Left(Line, 1) = "[" Then
             PrintLine(OutFileNum, Line)
             Line = ""
             Do Until EOF(InFileNum)
@@ -213,6 +218,7 @@ RetryLoop:
         Call Kill(OutFileName)
         Call BackupFile(CPathObj.pathtypeEnum.pathtypeINIFile)
         Exit Sub
+ErrorHandler:
         FileClose(InFileNum)
         If Err.Number = 53 Then
             FileOpen(InFileNum, INI_FileName, OpenMode.Output)
@@ -232,7 +238,7 @@ RetryLoop:
 
     ''' <summary>
     ''' Replaces the output-model preferences section, with the body written by SaveOutputPref.
-    ''' Errors reach the caller.
+    ''' Errors are handled and reported here.
     ''' </summary>
     Public Sub Write_INI_OutputPref()
         Dim LineNum As Integer
@@ -245,6 +251,7 @@ RetryLoop:
         Dim PathObjtype As CPathObj.pathtypeEnum
         Dim MsgString As String
 
+        On Error GoTo ErrorHandler
         PathObjtype = CPathObj.pathtypeEnum.pathtypeINIFile
         OutFileName = GetTempFileName(PathObjtype)
         OutFileNum = FreeFile()
@@ -260,7 +267,7 @@ RetryLoop:
             PrintLine(OutFileNum, Line)
         Loop
         'At this point, the line has been found or we are at the end of the database
-        If (EOF(InFileNum)) Then
+        If ToUpperAFT(Line) <> SectionHeader Then
             PrintLine(OutFileNum, " ")
             PrintLine(OutFileNum, SectionHeader)
         End If
@@ -272,7 +279,7 @@ RetryLoop:
         Do Until Left(Line, 1) = "[" Or EOF(InFileNum)
             Line = LineInput(InFileNum)
         Loop
-        If Not EOF(InFileNum) Then
+        If Left(Line, 1) = "[" Then
             PrintLine(OutFileNum, Line)
             Line = ""
             Do Until EOF(InFileNum)
@@ -287,6 +294,7 @@ RetryLoop:
         Call Kill(OutFileName)
         Call BackupFile(CPathObj.pathtypeEnum.pathtypeINIFile)
         Exit Sub
+ErrorHandler:
         FileClose(InFileNum)
         If Err.Number = 53 Then
             FileOpen(InFileNum, INI_FileName, OpenMode.Output)
@@ -343,7 +351,7 @@ RetryLoop:
 
     ''' <summary>
     ''' Replaces the parameter-model preferences section, with the body written by SaveParamPref.
-    ''' Errors reach the caller.
+    ''' Errors are handled and reported here.
     ''' </summary>
     Public Sub Write_INI_ParamPref()
         Dim LineNum As Integer
@@ -356,6 +364,7 @@ RetryLoop:
         Dim PathObjtype As CPathObj.pathtypeEnum
         Dim MsgString As String
 
+        On Error GoTo ErrorHandler
 
         PathObjtype = CPathObj.pathtypeEnum.pathtypeINIFile
         OutFileName = GetTempFileName(PathObjtype)
@@ -372,7 +381,7 @@ RetryLoop:
             PrintLine(OutFileNum, Line)
         Loop
         'At this point, the line has been found or we are at the end of the database
-        If (EOF(InFileNum)) Then
+        If ToUpperAFT(Line) <> SectionHeader Then
             PrintLine(OutFileNum, " ")
             PrintLine(OutFileNum, SectionHeader)
         End If
@@ -384,7 +393,7 @@ RetryLoop:
         Do Until Left(Line, 1) = "[" Or EOF(InFileNum)
             Line = LineInput(InFileNum)
         Loop
-        If Not EOF(InFileNum) Then
+        If Left(Line, 1) = "[" Then
             PrintLine(OutFileNum, Line)
             Line = ""
             Do Until EOF(InFileNum)
@@ -399,6 +408,7 @@ RetryLoop:
         Call Kill(OutFileName)
         Call BackupFile(CPathObj.pathtypeEnum.pathtypeINIFile)
         Exit Sub
+ErrorHandler:
         FileClose(InFileNum)
         If Err.Number = 53 Then
             FileOpen(InFileNum, INI_FileName, OpenMode.Output)
