@@ -43,7 +43,7 @@ Partial Module IOFILES
         Loop
         ' If the header is never found, the whole file has been copied, so a new section is
         ' appended at the end.
-        If EOF(OldFID) Then 'Section header didn't exist, so add it
+        If UCase(STR) <> DoneStr Then 'Section header didn't exist, so add it
             PrintLine(NewFID, " ")
             PrintLine(NewFID, DoneStr)
         End If
@@ -60,7 +60,7 @@ Partial Module IOFILES
         Do Until Left(STR, 1) = "[" Or EOF(OldFID) = True
             STR = LineInput(OldFID)
         Loop
-        If EOF(OldFID) = False Then
+        If Left(STR, 1) = "[" Then
             ' The header that ended the skip loop was already consumed, so it has to be written
             ' here or the following section would lose its header.
             PrintLine(NewFID, STR)
@@ -140,7 +140,7 @@ ErrHandler:
             STR1 = Trim(STR1)
             PrintLine(NewFID, STR1)
         Loop
-        If EOF(OldFID) Then 'Section header didn't exist, so add it
+        If STR1 <> "[Local Iteration Preferences]" Then 'Section header didn't exist, so add it
             PrintLine(NewFID, " ")
             PrintLine(NewFID, "[Local Iteration Preferences]")
         End If
@@ -157,7 +157,7 @@ ErrHandler:
         Do Until Left(STR1, 1) = "[" Or EOF(OldFID) = True
             STR1 = LineInput(OldFID)
         Loop
-        If EOF(OldFID) = False Then
+        If Left(STR1, 1) = "[" Then
             PrintLine(NewFID, STR1)
             STR1 = ""
             Do Until EOF(OldFID) = True
@@ -188,7 +188,9 @@ ErrHandler:
             MsgBox(ErrorString, MsgBoxStyle.Information, AFTAppName)
             FileClose(NewFID)
             FileClose(OldFID)
-            Kill(FileName)
+            If FileExists(FileName) Then
+                Kill(FileName)
+            End If
         End If
     End Sub
     Public Sub Write_INI_UnitPref() ' NOTE!!!! If this subroutine is changed, make sure the function "UserUpdateHasOccurred" is still valid
@@ -220,7 +222,7 @@ ErrHandler:
             STR = Trim(STR)
             PrintLine(NewFID, STR)
         Loop
-        If EOF(OldFID) Then 'Section header didn't exist, so add it
+        If UCase(STR) <> DoneStr Then 'Section header didn't exist, so add it
             PrintLine(NewFID, " ")
             PrintLine(NewFID, DoneStr)
         End If
@@ -234,7 +236,7 @@ ErrHandler:
         Do Until Left(STR, 1) = "[" Or EOF(OldFID) = True
             STR = LineInput(OldFID)
         Loop
-        If EOF(OldFID) = False Then
+        If Left(STR, 1) = "[" Then
             PrintLine(NewFID, STR)
             STR = ""
             Do Until EOF(OldFID) = True
@@ -299,7 +301,7 @@ ErrHandler:
             STR = Trim(STR)
             PrintLine(NewFID, STR)
         Loop
-        If EOF(OldFID) Then 'Section header didn't exist, so add it
+        If UCase(STR) <> UCase(DoneStr) Then 'Section header didn't exist, so add it
             PrintLine(NewFID, " ")
             PrintLine(NewFID, DoneStr)
         End If
@@ -313,7 +315,7 @@ ErrHandler:
         Do Until Left(STR, 1) = "[" Or EOF(OldFID) = True
             STR = LineInput(OldFID)
         Loop
-        If EOF(OldFID) = False Then
+        If Left(STR, 1) = "[" Then
             PrintLine(NewFID, STR)
             STR = ""
             Do Until EOF(OldFID) = True
@@ -379,7 +381,7 @@ ErrHandler:
             STR = Trim(STR)
             PrintLine(NewFID, STR)
         Loop
-        If EOF(OldFID) Then 'Section header didn't exist, so add it
+        If UCase(STR) <> DoneStr Then 'Section header didn't exist, so add it
             PrintLine(NewFID, " ")
             PrintLine(NewFID, DoneStr)
         End If
@@ -395,7 +397,7 @@ ErrHandler:
         Do Until Left(STR, 1) = "[" Or EOF(OldFID) = True
             STR = LineInput(OldFID)
         Loop
-        If EOF(OldFID) = False Then
+        If Left(STR, 1) = "[" Then
             PrintLine(NewFID, STR)
             STR = ""
             Do Until EOF(OldFID) = True
@@ -455,18 +457,21 @@ ErrHandler:
                 STR = Trim(STR)
                 PrintLine(NewFID, STR)
             Loop
-            If EOF(OldFID) Then 'Section header didn't exist
+            If STR <> "[Tab Style Preferences]" Then 'Section header didn't exist
                 PrintLine(NewFID, " ")
                 PrintLine(NewFID, "[Tab Style Preferences]")
             End If
         Catch ex As Exception
             FileClose(OldFID)
             ' Err is filled in when an exception is caught, so the file-not-found number can still
-            ' be tested. Only that case creates the file, and nothing here retries the open.
+            ' be tested. Only that case creates the file, reopens it for reading and adds the header.
             If Err.Number = 53 Then
                 'Orig file didn't exits, so create new one
                 FileOpen(OldFID, INI_FileName, OpenMode.Output)
                 FileClose(OldFID)
+                FileOpen(OldFID, INI_FileName, OpenMode.Input, , OpenShare.Shared)
+                PrintLine(NewFID, " ")
+                PrintLine(NewFID, "[Tab Style Preferences]")
             End If
         End Try
 
@@ -478,7 +483,7 @@ ErrHandler:
             Do Until Left(STR, 1) = "[" Or EOF(OldFID) = True
                 STR = LineInput(OldFID)
             Loop
-            If EOF(OldFID) = False Then
+            If Left(STR, 1) = "[" Then
                 PrintLine(NewFID, STR)
                 STR = ""
                 Do Until EOF(OldFID) = True
