@@ -191,7 +191,7 @@ readminimumerror:
         Loop
 
         ' When the heading was not found, the section is added at the end of the file.
-        If EOF(InitFileUnit) Then
+        If TempString <> "[Module Startup]" Then
             PrintLine(TempFileUnit, " ") ' Write to the temp file.
             PrintLine(TempFileUnit, "[Module Startup]") ' Write to the temp file.
         End If
@@ -208,7 +208,7 @@ readminimumerror:
             TempString = LineInput(InitFileUnit)
         Loop
 
-        If Not EOF(InitFileUnit) Then
+        If Left(TempString, 1) = "[" Then
             ' The heading that stopped the skip loop has already been read, so it is written here
             ' before the remaining lines are copied.
             PrintLine(TempFileUnit, TempString) ' Write to the temp file.
