@@ -243,7 +243,7 @@ Try
 
   ' Reaching the end without the header means the section did not exist. It is appended after a
   ' separator line.
-  If EOF(INIINPUT) Then
+  If EOF(INIINPUT) And ReadLine <> "[PrintPageConfig]" Then
     PrintLine(INIFile, " ")
     PrintLine(INIFile, "[PrintPageConfig]")
   End If
@@ -255,7 +255,7 @@ Try
   Do Until Left(ReadLine, 1) = "[" Or EOF(INIINPUT)
    ReadLine = LineInput(INIINPUT)
   Loop
-  If Not EOF(INIINPUT) Then
+  If Left(ReadLine, 1) = "[" Then
     PrintLine(INIFile, ReadLine)
     ReadLine = ""
     Do Until EOF(INIINPUT)
