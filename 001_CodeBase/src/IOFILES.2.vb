@@ -131,15 +131,15 @@ Partial Module IOFILES
             LocalVRDataUDT.ShowOnFirstPipe = IndexArray(9)
             LocalVRDataUDT.UseClosedSymbols = IndexArray(10)
             LocalVRDataUDT.UseClosedStyle = IndexArray(11)
-            ' J is 17 after the merge loop, so options 12 to 16 are applied. When no parent info
-            ' is given, J is still 0 here, so only options 5 to 11 are set.
-            If J > 11 Then
+            ' Options 12 to 15 are applied only when at least 15 values were read, and option 16
+            ' only when at least 16 were read.
+            If NumRanges >= 15 Then
                 LocalVRDataUDT.ShowBackgroundPicture = IndexArray(12)
                 LocalVRDataUDT.ShowGrid = IndexArray(13)
                 LocalVRDataUDT.ShowScenarioName = IndexArray(14)
                 LocalVRDataUDT.ShowTime = IndexArray(15)
             End If
-            If J > 15 Then LocalVRDataUDT.VRShowLinkedPipes = IndexArray(16)
+            If NumRanges >= 16 Then LocalVRDataUDT.VRShowLinkedPipes = IndexArray(16)
         End If
 		
         'read VRAutoRefresh
