@@ -37,6 +37,7 @@ Partial Module IOFILES
         TempFile = GetTempFileName(CPathObj.pathtypeEnum.pathtypeINIFile)
 
         SolSectionStr = "[Solution Preferences]"
+        On Error GoTo PROC_ERROR
         ' FreeFile is called after the temp file is opened, so the INI gets a different file
         ' number.
         FileNum2 = FreeFile()
@@ -57,7 +58,7 @@ Partial Module IOFILES
         Loop
 
         'if hit the end (not likely) and no section, add section header
-        If EOF(FileNum1) Then
+        If Str <> SolSectionStr Then
             PrintLine(FileNum2, " ")
             PrintLine(FileNum2, SolSectionStr)
         End If
@@ -75,7 +76,7 @@ Partial Module IOFILES
             Str = LineInput(FileNum1)
         Loop
 
-        If Not EOF(FileNum1) Then
+        If Left(Str, 1) = "[" Then
             ' The skip loop already read the next header, so it has to be printed here or that
             ' section loses its header.
             PrintLine(FileNum2, Str)
@@ -102,7 +103,6 @@ Partial Module IOFILES
         Exit Sub
 
 PROC_ERROR:
-        On Error GoTo FILE_ERROR
         FileClose(FileNum1) 'assume locked true error
         ' Resume retries the statement that raised the error, now that an empty INI file exists.
         If Err.Number = 53 Then 'file did not yet exist error, create a dummy ini file
@@ -143,6 +143,7 @@ FILE_ERROR:
         TempFile = GetTempFileName(CPathObj.pathtypeEnum.pathtypeINIFile)
 
         SysDataSectionStr = "[System Data Preferences]"
+        On Error GoTo PROC_ERROR
         ' FreeFile is called after the temp file is opened, so the INI gets a different file
         ' number.
         FileNum2 = FreeFile()
@@ -160,7 +161,7 @@ FILE_ERROR:
         Loop
 
         'if hit the end (not likely) and no section, add section header
-        If EOF(FileNum1) Then
+        If Str <> SysDataSectionStr Then
             PrintLine(FileNum2, " ")
             PrintLine(FileNum2, SysDataSectionStr)
         End If
@@ -176,7 +177,7 @@ FILE_ERROR:
             Str = LineInput(FileNum1)
         Loop
 
-        If Not EOF(FileNum1) Then
+        If Left(Str, 1) = "[" Then
             ' The skip loop consumed the next header, so it is printed here.
             PrintLine(FileNum2, Str)
             'copy the rest of the file to the temp file
@@ -198,7 +199,6 @@ FILE_ERROR:
         Exit Sub
 
 PROC_ERROR:
-        On Error GoTo FILE_ERROR
         FileClose(FileNum1) 'assume locked true error
         If Err.Number = 53 Then 'file did not yet exist error, create a dummy ini file
             FileOpen(FileNum1, INI_FileName, OpenMode.Output)
@@ -247,9 +247,9 @@ FILE_ERROR:
         PrintLine(FileNum, "PresRelTol= " & CDecimalWrite(ToSTR(SolutionData.RelPressure))) 'Print 1
         PrintLine(FileNum, "Exhaustive= " & CDecimalWrite(ToSTR(SolutionData.UseExhaustivePressureTolerance))) 'Print 1
 
-        Print(FileNum, "EnthTolType= " & CDecimalWrite(ToSTR(SolutionData.TemperatureEnthalpyType))) 'Print 2
-        Print(FileNum, "EnthAbsTol= " & CDecimalWrite(ToSTR(SolutionData.AbsTemperatureEnthalpy)) & "," & SolutionData.TemperatureEnthalpyUnits) 'Print 2
-        Print(FileNum, "EnthRelTol= " & CDecimalWrite(ToSTR(SolutionData.RelTemperatureEnthalpy))) 'Print 2
+        PrintLine(FileNum, "EnthTolType= " & CDecimalWrite(ToSTR(SolutionData.TemperatureEnthalpyType))) 'Print 2
+        PrintLine(FileNum, "EnthAbsTol= " & CDecimalWrite(ToSTR(SolutionData.AbsTemperatureEnthalpy)) & "," & SolutionData.TemperatureEnthalpyUnits) 'Print 2
+        PrintLine(FileNum, "EnthRelTol= " & CDecimalWrite(ToSTR(SolutionData.RelTemperatureEnthalpy))) 'Print 2
 
         PrintLine(FileNum, "FlowTolType= " & CDecimalWrite(ToSTR(SolutionData.FlowType))) 'Print 3
         PrintLine(FileNum, "FlowAbsTolType= " & CDecimalWrite(ToSTR(SolutionData.AbsFlowType))) 'Print 3
@@ -260,14 +260,14 @@ FILE_ERROR:
         PrintLine(FileNum, "ConsAbsTol= " & CDecimalWrite(ToSTR(SolutionData.AbsConcentration)) & "," & SolutionData.ConcentrationUnits) 'Print 4
         PrintLine(FileNum, "ConsRelTol= " & CDecimalWrite(ToSTR(SolutionData.RelConcentration))) 'Print 4
 
-        Print(FileNum, "Method= " & CDecimalWrite(ToSTR(SolutionData.SolutionMethod))) 'Print 5
-        Print(FileNum, "Segment Units= " & CDecimalWrite(SolutionData.LengthSegmentUnits)) 'Print 5b
-        Print(FileNum, "Segments= " & CDecimalWrite(ToSTR(SolutionData.LengthSegments))) 'Print 5
-        Print(FileNum, "Mach Size= " & CDecimalWrite(ToSTR(SolutionData.MachSize))) 'Print 6
-        Print(FileNum, "IsothermalTemp= " & CDecimalWrite(ToSTR(SolutionData.IsothermalTemperature))) 'Print 7b
-        Print(FileNum, "IsothermalTempUnits= " & CDecimalWrite(SolutionData.IsothermalTemperatureUnits)) 'Print 8
-        Print(FileNum, "UsePipeIsothermal= " & CDecimalWrite(ToSTR(SolutionData.UsePipeIsothermalWhenAvailable))) 'Print 9
-        Print(FileNum, "UseLumpedMethodToInitialize= " & CDecimalWrite(ToSTR(SolutionData.UseLumpedMethodToInitialize))) 'Print 10
+        PrintLine(FileNum, "Method= " & CDecimalWrite(ToSTR(SolutionData.SolutionMethod))) 'Print 5
+        PrintLine(FileNum, "Segment Units= " & CDecimalWrite(SolutionData.LengthSegmentUnits)) 'Print 5b
+        PrintLine(FileNum, "Segments= " & CDecimalWrite(ToSTR(SolutionData.LengthSegments))) 'Print 5
+        PrintLine(FileNum, "Mach Size= " & CDecimalWrite(ToSTR(SolutionData.MachSize))) 'Print 6
+        PrintLine(FileNum, "IsothermalTemp= " & CDecimalWrite(ToSTR(SolutionData.IsothermalTemperature))) 'Print 7b
+        PrintLine(FileNum, "IsothermalTempUnits= " & CDecimalWrite(SolutionData.IsothermalTemperatureUnits)) 'Print 8
+        PrintLine(FileNum, "UsePipeIsothermal= " & CDecimalWrite(ToSTR(SolutionData.UsePipeIsothermalWhenAvailable))) 'Print 9
+        PrintLine(FileNum, "UseLumpedMethodToInitialize= " & CDecimalWrite(ToSTR(SolutionData.UseLumpedMethodToInitialize))) 'Print 10
 
         PrintLine(FileNum, "RelaxationType= " & CDecimalWrite(ToSTR(SolutionData.RelaxationType))) 'Print 11
         PrintLine(FileNum, "FlowRelaxation= " & CDecimalWrite(ToSTR(SolutionData.FlowRelaxation))) 'Print 11
@@ -285,12 +285,12 @@ FILE_ERROR:
         PrintLine(FileNum, "ConcentrationBalance= " & CDecimalWrite(ToSTR(SolutionData.ConcentrationBalance))) 'Print 37
 
         PrintLine(FileNum, "Maximum Iterations= " & CDecimalWrite(ToSTR(SolutionData.MaxIterations))) 'Print 31
-        Print(FileNum, "Maximum Local Iterations= " & CDecimalWrite(ToSTR(SolutionData.Max_Local_Iterations))) 'Print 32
-        Print(FileNum, "MaxLocalIterationRetries= " & CDecimalWrite(ToSTR(SolutionData.MaxLocalIterationRetries))) 'Print 32
-        Print(FileNum, "Local Iteration Tolerance= " & CDecimalWrite(ToSTR(SolutionData.ToleranceOnLocalIteration))) 'Print 32a
+        PrintLine(FileNum, "Maximum Local Iterations= " & CDecimalWrite(ToSTR(SolutionData.Max_Local_Iterations))) 'Print 32
+        PrintLine(FileNum, "MaxLocalIterationRetries= " & CDecimalWrite(ToSTR(SolutionData.MaxLocalIterationRetries))) 'Print 32
+        PrintLine(FileNum, "Local Iteration Tolerance= " & CDecimalWrite(ToSTR(SolutionData.ToleranceOnLocalIteration))) 'Print 32a
 
-        Print(FileNum, "NumInternalSectionsSimplied= " & CDecimalWrite(ToSTR(SolutionData.NumInternalSectionsForSimpliedMethods))) 'Print 34
-        Print(FileNum, "SolverNonProgress= " & CDecimalWrite(ToSTR(SolutionData.SolverNonProgressIterations))) 'Print 35
+        PrintLine(FileNum, "NumInternalSectionsSimplied= " & CDecimalWrite(ToSTR(SolutionData.NumInternalSectionsForSimpliedMethods))) 'Print 34
+        PrintLine(FileNum, "SolverNonProgress= " & CDecimalWrite(ToSTR(SolutionData.SolverNonProgressIterations))) 'Print 35
 
         PrintLine(FileNum, "Keep Iteration History= " & CDecimalWrite(ToSTR(SolutionData.KeepHistory))) 'Print 32b
         PrintLine(FileNum, "Matrix Method= " & CDecimalWrite(ToSTR(SolutionData.MatrixMethod))) 'Print 38
@@ -324,6 +324,7 @@ FILE_ERROR:
         TempFile = GetTempFileName(CPathObj.pathtypeEnum.pathtypeINIFile)
 
         SolSectionStr = "[Advanced Solution Parameters]"
+        On Error GoTo PROC_ERROR
         ' FreeFile is called after the temp file is opened, so the INI gets a different file
         ' number.
         FileNum2 = FreeFile()
@@ -343,7 +344,7 @@ FILE_ERROR:
         Loop
 
         'if hit the end (not likely) and no section, add section header
-        If EOF(FileNum1) Then
+        If Str <> SolSectionStr Then
             PrintLine(FileNum2, " ")
             PrintLine(FileNum2, SolSectionStr)
         End If
@@ -359,7 +360,7 @@ FILE_ERROR:
             Str = LineInput(FileNum1)
         Loop
 
-        If Not EOF(FileNum1) Then
+        If Left(Str, 1) = "[" Then
             ' The skip loop consumed the next header, so it is printed here.
             PrintLine(FileNum2, Str)
             'copy the rest of the file to the temp file
@@ -381,7 +382,6 @@ FILE_ERROR:
         Exit Sub
 
 PROC_ERROR:
-        On Error GoTo FILE_ERROR
         FileClose(FileNum1) 'assume locked true error
         ' Resume retries the statement that raised the error, now that an empty INI file exists.
         If Err.Number = 53 Then 'file did not yet exist error, create a dummy ini file
