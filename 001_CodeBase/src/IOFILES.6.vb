@@ -225,6 +225,8 @@ Partial Module IOFILES
         ' finished.
         TempFile = GetTempFileName(CPathObj.pathtypeEnum.pathtypeINIFile)
 
+        On Error GoTo ErrHandler
+
         TheFileNumber = FreeFile()
         FileOpen(TheFileNumber, TempFile, OpenMode.Output)
 
@@ -241,7 +243,7 @@ Partial Module IOFILES
         Loop
 
         'Here where the INI file does not have [TOOLBOX PREFERENCES] set up
-        If EOF(INIFileNum) Then
+        If InputBuffer <> DatabaseObj(1).GetDBSectionHeader(6, False) Then
             PrintLine(TheFileNumber, " ")
             PrintLine(TheFileNumber, DatabaseObj(1).GetDBSectionHeader(6, False)) 'otherwise write another one
         End If
@@ -259,7 +261,7 @@ Partial Module IOFILES
         Loop
         ' Only when another section follows is its heading written, followed by the rest of the
         ' file.
-        If Not EOF(INIFileNum) Then
+        If Left(InputBuffer, 1) = "[" Then
             PrintLine(TheFileNumber, InputBuffer)
             InputBuffer = ""
             Do Until EOF(INIFileNum)
@@ -280,6 +282,7 @@ Partial Module IOFILES
 
         Exit Sub
 
+ErrHandler:
         FileClose(INIFileNum)
 
         If Err.Number = 53 Then 'File Not Found
