@@ -504,7 +504,7 @@ ErrHandler:
     ' Only tools with a positive position are made visible here. Others keep their current
     ' visibility.
     For j = 1 To 29
-        If ToolboxData(j).Position > 0 Then
+        If IsJctTypeValidForApp(j) AndAlso ToolboxData(j).Position > 0 Then
             FORMWorkspace.IMG_Toolbox(j).Visible = True
         End If
     Next
