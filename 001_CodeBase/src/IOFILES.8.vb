@@ -140,7 +140,7 @@ Partial Module IOFILES
             If Left(LineIn, 8) <> "AnnotDef" Then GoTo ErrHandler
             ' Drops the first 9 characters, the "AnnotDef" key plus one separator, so
             ' "AnnotDef=Flow" returns "Flow".
-            LineIn = Microsoft.VisualBasic.Right(LineIn, Len(LineIn) - 9)
+            LineIn = Microsoft.VisualBasic.Right(LineIn, Max(Len(LineIn) - 9, 0))
             Read_INI_AnnotDefault = Trim(LineIn)
             FileClose(INFileNumber)
             Exit Function
