@@ -356,6 +356,7 @@ READ_FAILED:
         Dim Line As String
 
         TempFile = GetTempFileName(CPathObj.pathtypeEnum.pathtypeINIFile)
+        On Error GoTo ErrHand
         NewFile = FreeFile()
         FileOpen(NewFile, TempFile, OpenMode.Output)
         TestFile = FreeFile()
@@ -372,9 +373,9 @@ READ_FAILED:
             TestLine = Trim(TestLine)         ' remove any extra junk
             PrintLine(NewFile, TestLine)
         Loop
-        ' Reaching end of file means the graph header was never found. It is appended after a
+        ' When the graph header was never found, it is appended after a
         ' blank line so the new preferences still sit under their section.
-        If EOF(TestFile) Then
+        If ToUpperAFT(TestLine) <> CheckHead Then
             PrintLine(NewFile, " ")             ' create a seperation blank
             PrintLine(NewFile, CheckHead)       ' and re-add the header
         End If
@@ -388,7 +389,7 @@ READ_FAILED:
         Do Until Left(TestLine, 1) = "[" Or EOF(TestFile)
             TestLine = LineInput(TestFile)
         Loop
-        If EOF(TestFile) = False Then
+        If Left(TestLine, 1) = "[" Then
             ' The search loop has already consumed this header, so it has to be written out here
             ' or that section would lose its header.
             PrintLine(NewFile, TestLine)        ' this is the new header from the source file  
