@@ -59,7 +59,7 @@ Friend Class IconForm
             tbc8.Visible = False
             tbColorPick.Checked = False
             Me.Height = 202
-            tbColor.Visible = True
+            tbColor.Visible = False
         ElseIf IconFormXpand = True Then
             tbColorPick.Checked = True
             tbColor.Visible = True
