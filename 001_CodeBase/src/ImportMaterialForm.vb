@@ -230,6 +230,15 @@ Friend Class ImportMaterialForm
 				If ErrorOccurred = MsgBoxResult.No Then Exit Do
 			End If
 
+			If ReadOK And (CMB_Geometry.AFTListSelectedValue = CONCENTRIC_PIPE) And (CSingle(Temp_Renamed(5), False, False) >= CSingle(Temp_Renamed(4), False, False)) Then
+				ReadOK = False
+				ErrMsg = "An inner pipe OD not smaller than the outer pipe ID was detected in your input file on line " & ToSTR(LineCounter) & "."
+				ErrMsg = ErrMsg & " This entry will be discarded. Do you want " & AFTAppName & " to continue "
+				ErrMsg = ErrMsg & " reading the file?"
+				ErrorOccurred = MsgBox(ErrMsg, MsgBoxStyle.Question + MsgBoxStyle.YesNo, AFTAppName)
+				If ErrorOccurred = MsgBoxResult.No Then Exit Do
+			End If
+
 			If (ReadOK) Then
 
 				MaterialName = Temp_Renamed(1)
@@ -290,7 +299,7 @@ Friend Class ImportMaterialForm
 				NominalSize = Clean_String(NominalSize)
 				PipeType = Clean_String(PipeType)
 
-				If LineCounter = 1 Then
+				If Len(FrictionData) = 0 Then
 
 					'Put the material and its friction data set in the database
 					MatData = MaterialName & New String(","c, 6)
@@ -430,8 +439,8 @@ Friend Class ImportMaterialForm
 				Instructions = Instructions & vbNewLine & "5) Wetted Perimeter"
 				Instructions = Instructions & vbNewLine & "6) Wall Thickness (optional)"
 				LBL_DiameterUnits.Text = "Wetted Perimeter Units:"
-				LBL_NonCylinder1.Enabled = False
-				CMB_NonCylinder1Units.Enabled = False
+				LBL_NonCylinder1.Enabled = True
+				CMB_NonCylinder1Units.Enabled = True
 			Case CONCENTRIC_PIPE
 				Instructions = Instructions & vbNewLine & "1) Material Name"
 				Instructions = Instructions & vbNewLine & "2) Nominal Size"
