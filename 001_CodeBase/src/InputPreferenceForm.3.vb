@@ -42,14 +42,18 @@ Partial Friend Class InputPreferenceForm
         ' Output mode creates or empties the file; the overwrite prompt is the only check before
         ' existing content is lost.
         FileOpen(OutFile, FORMMDI.CMDialogSave.FileName, OpenMode.Output)
-        'print header
-        PrintLine(OutFile, AFTAppNameVer & " Model Data Preferences")
-        PrintLine(OutFile, DatabaseObj(1).GetDBSectionHeader(9, False))
+        Try
+            'print header
+            PrintLine(OutFile, AFTAppNameVer & " Model Data Preferences")
+            PrintLine(OutFile, DatabaseObj(1).GetDBSectionHeader(9, False))
 
-        'print file data
-        SaveMDPref(OutFile)
-        'close file
-        FileClose(OutFile)
+            'print file data
+            SaveMDPref(OutFile)
+        Finally
+            'close file
+            FileClose(OutFile)
+            System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+        End Try
 
         With BTN_OK
             ' Focus is moved to OK only when it can actually take focus.
