@@ -330,6 +330,24 @@ Public Class SolverEntryTests
         Assert.InRange(JctResults(j).PStagIn - JctResults(j).PStagOut, 0.5407 - 0.001, 0.5407 + 0.001)
     End Sub
 
+    ' The same valve curve on a valve whose reference density is user specified, 1000 kg/m3: its
+    ' curve window keeps the stored units on OK.
+    <Fact>
+    Public Sub ValveCurveKeepsItsUserReferenceDensityUnits()
+        Dim j As Integer = SolverTests.BuildJunctionModel(JunctionTypeEnum.VALVE, 1)
+        With JctObj(j).JValve
+            .RefDensityType = refdensityEnum.UserSpecified
+            .RefDensityUserValue = 1000
+            .RefDensityUserUnits = "kg/m3"
+        End With
+        SetCurveInWindow(Of ValveForm)(j, Sub(f)
+                                              f.OPT_Loss_ResistanceCurve.Checked = True
+                                              f.BTN_Constants.PerformClick()
+                                              f.BTN_OK.PerformClick()
+                                          End Sub, {New String() {"0", "0"}, New String() {"0.1", "0.4"}, New String() {"0.2", "1.6"}})
+        Assert.Equal("kg/m3", JctObj(j).JValve.RefDensityUserUnits)
+    End Sub
+
     ' Compressor J2 of a fixed 4 psid rise with a check valve at its discharge, 20 psia before it
     ' and 25 psia after: 24 psia cannot reach 25, and the check valve lets nothing back: no flow.
     <Fact>
