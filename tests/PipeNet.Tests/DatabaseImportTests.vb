@@ -418,4 +418,29 @@ Public Class DatabaseImportTests
         Assert.Equal(JctIndexFromTag(2), PipeObj(1).DownstreamJctIndex)
     End Sub
 
+    ' Database, Pipe Material, Import File: a comma file whose first row has a zero diameter (Yes to
+    ' go on reading) and whose second row is "Import Steel,2 inch,STD,2.067"; the material is stored
+    ' with that size and type and with its friction data set, "Standard".
+    <Fact>
+    Public Sub MaterialImportKeepsRowsAfterARejectedFirstRow()
+        Dim DataFile As String = TempFile("Materials.csv")
+        IO.File.WriteAllLines(DataFile, {"Import Steel,1 inch,STD,0", "Import Steel,2 inch,STD,2.067"})
+        Dialogs.Answer(Of MaterialEditForm)(
+            Sub(frm)
+                Dialogs.Answer(Of ImportMaterialForm)(
+                    Sub(ImportFrm)
+                        ImportFrm.TXT_Roughness.Text = "0.0018"
+                        Dialogs.AnswerFile(DataFile)
+                        Dialogs.AnswerMessage(DialogResult.Yes)
+                        ImportFrm.BTN_Import.PerformClick()
+                    End Sub)
+                frm.BTN_ImportFile.PerformClick()
+                frm.BTN_OK.PerformClick()
+            End Sub)
+        FORMMDI.MNU_DatabaseMaterial()
+        Dim Material As CPipeMaterial = PipeMaterialList(GetMatNameIndex("Import Steel"))
+        Assert.Equal(2.067!, Material.PipeSize(1).PipeType(1).ID)
+        Assert.Equal("Standard", Material.FrictionDescription(1))
+    End Sub
+
 End Class
