@@ -425,6 +425,22 @@ Public Class AnalysisSetupTests
         Assert.Equal(2.5!, GSCManager.GoalObj(1).GoalWeighting)
     End Sub
 
+    ' Goal Seek & Control: an objective scale value of 2.5, OK'd, then the window opened and OK'd
+    ' again, stays 2.5 (it was shown and saved back as a whole number).
+    <Fact>
+    Public Sub ObjectiveScaleValueKeepsItsFractionWhenReopened()
+        BuildTwoPressureModel()
+        FORMMDI.gscAccess = gscAccessEnum.gscAccessUse
+        For Each Typed As String In {"2.5", Nothing}
+            Dialogs.Answer(Of GSCForm)(Sub(f)
+                                           If Typed IsNot Nothing Then f.TXT_ObjScaledValue.Text = Typed
+                                           f.BTN_OK.PerformClick()
+                                       End Sub)
+            FORMMDI.MNU_AnalysisGSC()
+        Next
+        Assert.Equal(2.5, GSCData.DOTCtrlData(DOTCtrlEnum.DOTCtrlObjScaleValue).ParamVal)
+    End Sub
+
     ' J1 24 psia at 0 ft, J2 15 psia at 2500 ft (its window), 1800 ft of 0.12 ft pipe (A = 0.011310
     ' ft2), air at 68 deg. F: pipe 1's window opened by a double-click on its goal row in Goal Seek
     ' & Control and closed by its OK keeps its ends at the junctions' elevations (they were set to
