@@ -285,6 +285,51 @@ Public Class GraphResultsTests
         Assert.Equal(0.340048, Composite.Last().Values(0), 5)
     End Sub
 
+    ' Compressors J3 and J5 (each 0.5 - 0.04 Q^2 psid, Q in lbm/hr) in series from J2 (14.7 psia)
+    ' through pipes 2, 3 and 4 to J1 (15.0 psia), as a Series (Composite) curve: each carries the
+    ' whole flow, so the Generation Details give each 100 percent of it and the point's flow,
+    ' 1E-4 lbm/sec first (0.36 lbm/hr, 0.494816 psid each, 0.989632 together).
+    <Fact>
+    Public Sub SeriesCompositeDetailsGiveEachCompressorTheWholeFlow()
+        BuildTwoPressureModel(15.0!)
+        Dim Api As New AFTAPI.AFTAPIService
+        Assert.Equal("", Api.AFTAPIAddJctByCoords(JunctionTypeEnum.PUMP, 3, 250, 300))
+        Assert.Equal("", Api.AFTAPIAddJctByCoords(JunctionTypeEnum.PUMP, 5, 250, 500))
+        Assert.Equal("", Api.AFTAPIAddPipe(2, 2, 3))
+        Assert.Equal("", Api.AFTAPIAddPipe(3, 3, 5))
+        Assert.Equal("", Api.AFTAPIAddPipe(4, 5, 1))
+        AutoConnectAll(False)
+        For p As Integer = 2 To 4
+            PipeObj(p).LengthUnits = "feet" : PipeObj(p).AddLengthSegment(500) : PipeObj(p).IDUnits = "feet" : PipeObj(p).ID = 0.05 : PipeObj(p).IsPipeDefined(True)
+        Next
+        For Each J As Integer In {JctIndexFromTag(3), JctIndexFromTag(5)}
+            With JctObj(J).JPump
+                .PumpType = 0 : .Speed = 1 : .AddPumpConfig() : .CurrentConfig = 1
+                .FlowType = 1 : .FlowUnits = "lbm/hr" : .PressureType = 1 : .PressureUnits = "psid"
+                .PumpConfig(1).CurveFitConstant(0) = 0.5 : .PumpConfig(1).CurveFitConstant(2) = -0.04
+            End With
+            JctObj(J).IsJctDefined(False, False)
+        Next
+        RunAndShowGraphs()
+        With FORMGraphData
+            .tab_Specs.SelectedTabPage = .tab_PvS
+            .cmb_PvSCurveType.SelectedIndex = .cmb_PvSCurveType.FindStringExact("Series (Composite)")
+            .chklst_PvSMultiplePumps.SetItemChecked(0, True)
+            .chklst_PvSMultiplePumps.SetItemChecked(1, True)
+            .opt_PvSFlowRangeUser.Checked = True
+            .txt_PvSFlowStart.Text = "0.0001"
+            .txt_PvSFlowEnd.Text = "0.0006"
+            .cmb_PvSDataPoints.SelectedIndex = .cmb_PvSDataPoints.FindStringExact("6")
+            .btn_Apply.PerformClick()
+        End With
+        Assert.Empty(Dialogs.Messages)
+        Assert.Equal(0.989632, Points(FORMGraph.GRA_Data.Series.Cast(Of DevExpress.XtraCharts.Series)().Single(Function(s) s.LegendText = "COMP")).First().Values(0), 5)
+        For Each Tag As String In {"J3", "J5"}
+            Assert.Matches(Tag & "\t.*\tPercent of total flow = 100.0", FORMGraph.GenerationDetails)
+            Assert.Contains("Pump " & Tag & ", Flow =1.000E-04 lbm/sec,", FORMGraph.GenerationDetails)
+        Next
+    End Sub
+
     ' The main window's Show Junctions and Legend items, for the graph in front (the profile of
     ' pipes 2 and 3 with J1, J3 and J2 on it): each click hides, then shows again, the junction
     ' lines and labels or the legend, as the graph's own toolbar buttons do.
