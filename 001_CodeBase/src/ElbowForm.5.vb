@@ -30,6 +30,7 @@ Partial Friend Class ElbowForm
 				'New value is not yet selected - this happens when the form loads.
 				CMB_UserBaseAreaUnits.BindStart()
 				TXT_UserBaseArea.Text = ""
+				CMB_UserBaseAreaUnits.BindEnd()
 				
 			Else
 				Select Case CMB_BaseAreaType.AFTListSelectedValue()
@@ -39,6 +40,7 @@ Partial Friend Class ElbowForm
 					Case 0, 1, 4, 5
 						CMB_UserBaseAreaUnits.BindStart()
 						TXT_UserBaseArea.Text = ""
+						CMB_UserBaseAreaUnits.BindEnd()
 						CMB_UserBaseAreaUnits.Enabled = False
 						Call EnableTextBox(TXT_UserBaseArea, False, True, False)
 						

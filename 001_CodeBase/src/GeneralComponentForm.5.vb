@@ -241,6 +241,7 @@ Partial Friend Class GeneralComponentForm
 			If .SelectedIndex < 0 Then
 				CMB_UserBaseAreaUnits.BindStart()
 				TXT_UserBaseArea.Text = ""
+				CMB_UserBaseAreaUnits.BindEnd()
 			Else
 				Select Case CMB_BaseAreaType.AFTListSelectedValue()
 					' Types 0, 1, 4 and 5 take no user entry, so the units and value are cleared
@@ -248,6 +249,7 @@ Partial Friend Class GeneralComponentForm
 					Case 0, 1, 4, 5
 						CMB_UserBaseAreaUnits.BindStart()
 						TXT_UserBaseArea.Text = ""
+						CMB_UserBaseAreaUnits.BindEnd()
 						CMB_UserBaseAreaUnits.Enabled = False
 						Call EnableTextBox(TXT_UserBaseArea, False, True, False)
 					Case 2

@@ -96,6 +96,7 @@ Partial Friend Class HexForm
             If .SelectedIndex < 0 Then
                 CMB_UserBaseAreaUnits.BindStart()
                 TXT_UserBaseArea.Text = ""
+                CMB_UserBaseAreaUnits.BindEnd()
             Else
                 Select Case CMB_BaseAreaType.AFTListSelectedValue()
                     ' These base types take no user value, so the value and units are cleared and
@@ -103,6 +104,7 @@ Partial Friend Class HexForm
                     Case BaseAreaTypeEnum.baseareaUpstream, BaseAreaTypeEnum.baseareaUpstreamReduced, BaseAreaTypeEnum.baseareaDownstream, BaseAreaTypeEnum.baseareaDownstreamReduced
                         CMB_UserBaseAreaUnits.BindStart()
                         TXT_UserBaseArea.Text = ""
+                        CMB_UserBaseAreaUnits.BindEnd()
                         CMB_UserBaseAreaUnits.Enabled = False
                         Call CommonControls.EnableTextBox(TXT_UserBaseArea, False, True, False)
 
