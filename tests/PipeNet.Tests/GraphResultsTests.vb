@@ -528,6 +528,36 @@ Public Class GraphResultsTests
         Assert.Equal(Saved, Curve())
     End Sub
 
+    ' P1 moved by Move to Folder > <New Folder> into F1, then F2 and on to F11, the model saved
+    ' as, New, and opened again: the twelve folders come back in the order the list showed.
+    <Fact>
+    Public Sub GraphListKeepsTheOrderOfTwelveFoldersOnReopen()
+        BuildTwoPressureModel()
+        RunAndShowGraphs()
+        ProfileOf(0)
+        FORMGraphData.btn_Apply.PerformClick()
+        For i As Integer = 0 To 11
+            Dim Name As String = If(i = 0, "P1", "F" & i)
+            Dialogs.Answer(Of NameForm)(Sub(f)
+                                            f.TXT_Name.Text = Name
+                                            f.DialogResult = DialogResult.OK
+                                        End Sub)
+            If i = 0 Then FORMMenus.tb_gr_Create.PerformClick() : Continue For
+            FORMMDI.GraphList.lst_Current.SelectedNode = FindTreeNodeByText(FORMMDI.GraphList.lst_Current, "P1")
+            CType(FORMMenus.tb_gr_MovetoGroup, C1.Win.C1Command.C1CommandMenu).CommandLinks.Cast(Of C1.Win.C1Command.C1CommandLink)().Last().Command.PerformClick()
+        Next
+        Dim Folders = Function() FORMMDI.GraphList.lst_Current.Nodes.Cast(Of TreeNode)().Select(Function(n) n.Text).ToList()
+        Dim Shown As List(Of String) = Folders()
+        Dim ModelFile As String = TempFile("Folders.aro")
+        Dialogs.AnswerFile(ModelFile)
+        FORMMDI.MNU_FileSaveAs()
+        FORMMDI.MNU_FileNew()
+        Dialogs.AnswerFile(ModelFile)
+        FORMMDI.MNU_FileOpenProject()
+        Assert.Equal(12, Shown.Count)
+        Assert.Equal(Shown, Folders())
+    End Sub
+
     ' Profile of pipe 1 (1000 ft, 14.8 to 14.7 psia): Edit > Copy X-Y Data puts the graph's
     ' points on the clipboard, 0 ft 14.8 psia to 1000 ft 14.7 psia, as the graph toolbar's Copy
     ' X-Y Data does (no save dialog).
