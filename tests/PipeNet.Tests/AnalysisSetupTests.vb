@@ -663,6 +663,25 @@ Public Class AnalysisSetupTests
         Assert.True(SolutionData.UseImprovedStagStaticMethod)
     End Sub
 
+    ' Local Iteration Tolerance 7, Set as Default (Yes): File, New gives it to the new model (the
+    ' preferences were written run together on one line, and it was not read back).
+    <Fact>
+    Public Sub SolutionDefaultsReachANewModel()
+        BuildTwoPressureModel()
+        Dialogs.Answer(Of SolutionControlForm)(
+            Sub(frm)
+                frm.TXT_LocalIterationTolerance.Text = "7"
+                frm.BTN_SetAsDefault.PerformClick()
+                frm.BTN_Cancel.PerformClick()
+            End Sub)
+        Dialogs.AnswerMessage(DialogResult.Yes)
+        FORMMDI.MNU_AnalysisSolution()
+        ModelSavedFlag = True
+        FORMMDI.MNU_FileNew()
+
+        Assert.Equal(7.0!, SolutionData.ToleranceOnLocalIteration)
+    End Sub
+
     <Fact>
     Public Sub SolutionControlRefusesZeroIterationsThenStoresALimit()
         BuildTwoPressureModel()
