@@ -443,4 +443,32 @@ Public Class DatabaseImportTests
         Assert.Equal("Standard", Material.FrictionDescription(1))
     End Sub
 
+    ' Database, Energy Cost: a saved item deleted, then Close asks to save and Yes writes the file
+    ' without it.
+    <Fact>
+    Public Sub DeletedEnergyCostIsSavedOnClose()
+        Dim Db As String = TempFile("Energy.ecd")
+        Dialogs.Answer(Of EnergyCostForm)(
+            Sub(frm)
+                frm.BTN_New.PerformClick()
+                frm.TXT_Description.Text = "Test energy"
+                PipeFormsTests.ShowTabOf(frm.BTN_NewCostItem, frm.TAB_Specs)
+                frm.BTN_NewCostItem.PerformClick()
+                frm.GRD_EnergyCosts.set_TextMatrix(1, 0, "Power")
+                frm.GRD_EnergyCosts.set_TextMatrix(1, 1, "0.1")
+                Dialogs.AnswerFile(Db)
+                Dialogs.AnswerMessage(DialogResult.No)
+                frm.BTN_Save.PerformClick()
+                Assert.Contains("Power", IO.File.ReadAllText(Db))
+                frm.GRD_EnergyCosts.Row = 1
+                Dialogs.AnswerMessage(DialogResult.Yes)
+                frm.BTN_DeleteCost.PerformClick()
+                Dialogs.AnswerMessage(DialogResult.Yes)
+                Dialogs.AnswerMessage(DialogResult.No)
+                frm.BTN_Close.PerformClick()
+            End Sub)
+        FORMMDI.MNU_DatabaseEnergyCreate()
+        Assert.DoesNotContain("Power", IO.File.ReadAllText(Db))
+    End Sub
+
 End Class
