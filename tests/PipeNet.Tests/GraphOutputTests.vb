@@ -477,6 +477,26 @@ Public Class GraphOutputTests
         Assert.Empty(Dialogs.Messages)
     End Sub
 
+    ' A link to pipe 1, then pipe 1 deleted: File, Export Input opens again with the link kept,
+    ' its pipe shown as P1 marked (*).
+    <Fact>
+    Public Sub ExcelLinkWindowOpensAfterTheLinkedPipeIsDeleted()
+        RunBranchModel()
+        Dialogs.Answer(Of ExcelForm)(Sub(frm)
+                                         frm.tb_Ex_NewLink.PerformClick()
+                                         frm.Close()
+                                     End Sub)
+        FORMMDI.MNU_FileExportInput()
+        Assert.Equal("", New AFTAPI.AFTAPIService().AFTAPIRemoveObject(AFTAPI.ObjectType.Pipe, 1))
+        Dim Tag As String = Nothing
+        Dialogs.Answer(Of ExcelForm)(Sub(frm)
+                                         Tag = frm.GRD_ExportObjs.TextMatrix(1, 3)
+                                         frm.Close()
+                                     End Sub)
+        FORMMDI.MNU_FileExportInput()
+        Assert.Equal("P1   (*)", Tag)
+    End Sub
+
     ' The workbook picked first, then a link whose value cell is typed as C4: pipe 1's mass flow,
     ' 0.0119 lbm/s, lands in C4 of that workbook.
     <Fact>
