@@ -816,4 +816,26 @@ Public Class GraphResultsTests
         TabMenu(Lone, "Close Active Tab")
         Assert.Equal({"PipeThree", "PipeOne"}, FormGraphTabber.TabbedView1.Documents.Select(Function(d) CType(d.Control, GraphTilerUC).ActiveGraph.GraphGraphset.Name))
     End Sub
+
+    ' Format Plot Lines on the profile of pipe 2: the dialog's Reset and then Default leave its
+    ' line solid, as it was drawn and as the default is.
+    <Fact>
+    Public Sub PlotLinesResetAndDefaultLeaveTheLineSolid()
+        RunBranchPath()
+        ProfileOf(1)
+        FORMGraphData.btn_Apply.PerformClick()
+        Dim Style = Function() CType(FORMGraph.GRA_Data.Series(0).View, DevExpress.XtraCharts.SwiftPlotSeriesView).LineStyle.DashStyle
+        Assert.Equal(DevExpress.XtraCharts.DashStyle.Solid, Style())
+        Dim AfterReset As DevExpress.XtraCharts.DashStyle
+        Dialogs.Answer(Of GraphFmtSeries)(Sub(f)
+                                              f.btnReset.PerformClick()
+                                              AfterReset = Style()
+                                              f.btnDefault.PerformClick()
+                                              f.btnOK.PerformClick()
+                                          End Sub)
+        Dim Format As ToolStripDropDownItem = CType(ToolbarItem(FORMGraph.tsb_Graph_Results.Items, FORMGraph.cmFormat), ToolStripDropDownItem)
+        ToolbarItem(Format.DropDownItems, FORMGraph.tb_gr_FmtPlotLines).PerformClick()
+        Assert.Equal(DevExpress.XtraCharts.DashStyle.Solid, AfterReset)
+        Assert.Equal(DevExpress.XtraCharts.DashStyle.Solid, Style())
+    End Sub
 End Class
