@@ -270,8 +270,10 @@ Partial Friend Class CurveFitConfigurationForm
             End If
 
             ' This cell takes the same units as the head/pressure column.
-            ColUnits(yIndex) = ColUnits(NPSHIndex)
-            GRD_Data.set_Cell(CellPropertySettings.flexcpText, 2, yIndex, ColUnits(yIndex))
+            If yIndex > 0 AndAlso yIndex <= NumDataCols Then
+                ColUnits(yIndex) = ColUnits(NPSHIndex)
+                GRD_Data.set_Cell(CellPropertySettings.flexcpText, 2, yIndex, ColUnits(yIndex))
+            End If
 
 
             PowerType = .PowerType
@@ -311,7 +313,7 @@ Partial Friend Class CurveFitConfigurationForm
                     Case refdensityEnum.UserSpecified
                         OPT_UserSpecified.Checked = True
                         TXT_UserRefDensity.Text = CStr(.RefDensityUserValue)
-                        CMB_UserRefDensityUnits.AFTListSetSelectedItem(.RefDensityUserUnits)
+                        CMB_UserRefDensityUnits.AFTListSetSelectedItem(CStr(.RefDensityUserUnits))
 
                     Case Else
                         Debug.Assert(False)

@@ -30,6 +30,7 @@ Partial Friend Class ElbowForm
 				'New value is not yet selected - this happens when the form loads.
 				CMB_UserBaseAreaUnits.BindStart()
 				TXT_UserBaseArea.Text = ""
+				CMB_UserBaseAreaUnits.BindEnd()
 				
 			Else
 				Select Case CMB_BaseAreaType.AFTListSelectedValue()
@@ -39,6 +40,7 @@ Partial Friend Class ElbowForm
 					Case 0, 1, 4, 5
 						CMB_UserBaseAreaUnits.BindStart()
 						TXT_UserBaseArea.Text = ""
+						CMB_UserBaseAreaUnits.BindEnd()
 						CMB_UserBaseAreaUnits.Enabled = False
 						Call EnableTextBox(TXT_UserBaseArea, False, True, False)
 						
@@ -236,7 +238,7 @@ TXT_Error:
 				
 			Case 4
 				'Can't modify this input field in the 3-K type.
-				If KeyCode = System.Windows.Forms.Keys.Delete Or KeyCode = System.Windows.Forms.Keys.Insert Then
+				If (KeyCode = System.Windows.Forms.Keys.Delete Or KeyCode = System.Windows.Forms.Keys.Insert) And CMB_AltLossSelections.AFTListSelectedValue <> 16 Then
 					
 					'Don't let user go into the custom input field
 					' if the bend selected is a standard bend.
@@ -251,7 +253,7 @@ TXT_Error:
 				
 			Case 5
 				'Can't modify this input field in the Equivalent length type.
-				If KeyCode = System.Windows.Forms.Keys.Delete Or KeyCode = System.Windows.Forms.Keys.Insert Then
+				If (KeyCode = System.Windows.Forms.Keys.Delete Or KeyCode = System.Windows.Forms.Keys.Insert) And CMB_AltLossSelections.AFTListSelectedValue <> 3 Then
 					
 					'Don't let user go into the custom input field
 					' if the bend selected is a standard bend.
@@ -268,6 +270,8 @@ TXT_Error:
 				
 				
 		End Select 
+		
+		If KeyCode = 0 Then eventArgs.Handled = True
 		
 	End Sub
 	
@@ -376,7 +380,7 @@ TXT_Error:
 			Case 3
 				
 			Case 4
-				If KeyCode = System.Windows.Forms.Keys.Delete Or KeyCode = System.Windows.Forms.Keys.Insert Then
+				If (KeyCode = System.Windows.Forms.Keys.Delete Or KeyCode = System.Windows.Forms.Keys.Insert) And CMB_AltLossSelections.AFTListSelectedValue <> 16 Then
 					
 					'Don't let user go into the custom input field
 					' if the bend selected is a standard bend.
@@ -396,6 +400,8 @@ TXT_Error:
 				
 				
 		End Select 
+		
+		If KeyCode = 0 Then e.Handled = True
 		
 	End Sub
 	Private Sub TXT_Loss2_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TXT_Loss2.KeyPress
@@ -494,7 +500,7 @@ TXT_Error:
 				
 			Case 4
 				'Can't modify this input field in the 3-K type.
-				If KeyCode = System.Windows.Forms.Keys.Delete Or KeyCode = System.Windows.Forms.Keys.Insert Then
+				If (KeyCode = System.Windows.Forms.Keys.Delete Or KeyCode = System.Windows.Forms.Keys.Insert) And CMB_AltLossSelections.AFTListSelectedValue <> 16 Then
 					
 					'Don't let user go into the custom input field
 					' if the bend selected is a standard bend.
@@ -509,7 +515,7 @@ TXT_Error:
 				
 			Case 5
 				'Can't modify this input field in the Equivalent length type.
-				If KeyCode = System.Windows.Forms.Keys.Delete Or KeyCode = System.Windows.Forms.Keys.Insert Then
+				If (KeyCode = System.Windows.Forms.Keys.Delete Or KeyCode = System.Windows.Forms.Keys.Insert) And CMB_AltLossSelections.AFTListSelectedValue <> 3 Then
 					
 					'Don't let user go into the custom input field
 					' if the bend selected is a standard bend.
@@ -525,6 +531,8 @@ TXT_Error:
 				
 				
 		End Select 
+		
+		If KeyCode = 0 Then e.Handled = True
 		
 	End Sub
 	
@@ -819,19 +827,19 @@ TXT_Error:
 	
 	Private Sub BTN_SelectConstraint_All_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BTN_SelectConstraint_All.Click
 		' The first argument picks the action: -1 selects all, 1 inverts and 0 clears. The sizing
-		' tab status is then refreshed with the new selection count.
+		' tab status is then refreshed with the new count of checked constraints.
 		ListSelect(-1, LST_Constraints, True)
-		CheckOptimizationOnTab(TAB_Sizing, GetOption(FRM_Sizing, -1) - 1, GetOption(FRM_Sizing, -1), LST_Constraints.SelectedItems.Count)
+		CheckOptimizationOnTab(TAB_Sizing, GetOption(FRM_Sizing, -1) - 1, GetOption(FRM_Sizing, -1), LST_Constraints.CheckedItems.Count)
 	End Sub
 	
 	Private Sub BTN_SelectConstraint_Invert_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BTN_SelectConstraint_Invert.Click
 		ListSelect(1, LST_Constraints, True)
-		CheckOptimizationOnTab(TAB_Sizing, GetOption(FRM_Sizing, -1) - 1, GetOption(FRM_Sizing, -1), LST_Constraints.SelectedItems.Count)
+		CheckOptimizationOnTab(TAB_Sizing, GetOption(FRM_Sizing, -1) - 1, GetOption(FRM_Sizing, -1), LST_Constraints.CheckedItems.Count)
 	End Sub
 	
 	Private Sub BTN_SelectConstraint_None_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BTN_SelectConstraint_None.Click
 		ListSelect(0, LST_Constraints, True)
-		CheckOptimizationOnTab(TAB_Sizing, GetOption(FRM_Sizing, -1) - 1, GetOption(FRM_Sizing, -1), LST_Constraints.SelectedItems.Count)
+		CheckOptimizationOnTab(TAB_Sizing, GetOption(FRM_Sizing, -1) - 1, GetOption(FRM_Sizing, -1), LST_Constraints.CheckedItems.Count)
 	End Sub
 	
 	Private Sub LBL_ConnectedPipe_Downstream_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles LBL_ConnectedPipe_Downstream.DoubleClick

@@ -623,7 +623,10 @@ Friend Class GlobalPipeForm
         Cursor.Current = Cursors.Default
         SpecialForm.ShowDialog(Me)
 
-        If FormWasCancelled(SpecialForm) Then Exit Sub
+        If FormWasCancelled(SpecialForm) Then
+            SpecialForm.Dispose()
+            Exit Sub
+        End If
 
         ' The list is hidden while every check is rewritten, so it is not repainted once per item.
         Me.LST_Pipes.Visible = False
@@ -643,6 +646,7 @@ Friend Class GlobalPipeForm
             Me.LST_Pipes.SelectedItems.Clear()
             Me.LST_Pipes.Visible = True
         End With
+        SpecialForm.Dispose()
 
         Me.LBL_PipeCount.Text = BuildSelectedItemCountDescription(Me.LST_Pipes, MaxPipeIndex, "Selected:")
 
@@ -743,9 +747,12 @@ Friend Class GlobalPipeForm
             For i = 1 To .Rows - 1
                 If .Cell(CellPropertySettings.flexcpChecked, i, 1, i, 1) = CellCheckedSettings.flexChecked Then
                     CheckFlag = True
-                ' A group ends at a header row, or at the last row when that row is unchecked. At
-                ' a header, the group runs up to the row before it; at the last row, it includes
-                ' that row.
+                    If i = .Rows - 1 Then 'last item checked also ends the final group.
+                        EndingRow = i
+                        LastItemReached = True
+                    End If
+                ' A group ends at a header row, or at the last row. At a header, the group runs
+                ' up to the row before it; at the last row, it includes that row.
                 ElseIf .RowData(i) = 0 Or i = .Rows - 1 Then 'end of collapsed category...look for selected to determine to expand or collapse from SelectedStartingRow
                     If i = .Rows - 1 Then 'special case for last item.
                         EndingRow = i
@@ -868,6 +875,7 @@ Friend Class GlobalPipeForm
                 Call .ShowDataWithArray(0, 0, ErrorArray, ErrorCount, True, True)
             End With
             InfoForm.ShowDialog(Me)
+            InfoForm.Dispose()
         End If
 
         ' The cursor saved on entry is put back, whether or not the error window was shown.

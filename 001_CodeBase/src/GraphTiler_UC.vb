@@ -33,6 +33,7 @@ Friend Class GraphTiler_UC
                 gr.Dock = DockStyle.Top
                 gr.docGraphTiler = Me
                 gr.DocPanel = GraphTilerMainUC1.DockPanel1
+                newPanel = GraphTilerMainUC1.DockPanel1
                 GraphTilerMainUC1.Graph.pnlMultiGraph.Controls.Add(gr)
                 gr.SendToBack()
                 ' The "DockPanel" & count key is used both as the Tag and as the Graphs key, and
@@ -130,6 +131,7 @@ Friend Class GraphTiler_UC
         ' BeginUpdate and EndUpdate batch the panel rebuild into a single layout pass.
         DockManager1.BeginUpdate()
         DockManager1.Clear()
+        panels.Clear()
         Dim newPanel As DockPanel
         Dim g As Graph_UC
         Dim iCount As Integer
@@ -159,8 +161,7 @@ Friend Class GraphTiler_UC
             End Select
             newPanel.Text = ""
             newPanel.TabText = ""
-            newPanel.TabText = "DockPanel" & iCount
-            g.Tag = "DockPanel" & iCount
+            newPanel.TabText = CStr(g.Tag)
             newPanel.FloatSize = New Size(400, 300)
             panels.Add(newPanel) 'Add to panel list for easy tracking of panels
             newPanel.ControlContainer.Controls.Add(g)
@@ -183,7 +184,7 @@ Friend Class GraphTiler_UC
         Next
         DockManager1.EndUpdate()
         ' g holds the last graph placed in the loop.
-        GlobalDeclarations.FormGraphTabber.TabbedView1.ActivateDocument(g.docGraphTiler)
+        If g IsNot Nothing Then GlobalDeclarations.FormGraphTabber.TabbedView1.ActivateDocument(g.docGraphTiler)
     End Sub
 
     ''' <summary>
@@ -429,7 +430,7 @@ Friend Class GraphTiler_UC
 
         'Add graphs from panels to list
         For Each dp As DockPanel In DockManager1.Panels
-            Dim g As Graph_UC
+            Dim g As Graph_UC = Nothing
             ' A graph is found either two or three levels below the dock panel.
             If TypeOf dp.Controls(0).Controls(0).Controls(0) Is Graph_UC Then
                 g = dp.Controls(0).Controls(0).Controls(0)
@@ -437,10 +438,12 @@ Friend Class GraphTiler_UC
                 g = dp.Controls(0).Controls(0)
             End If
 
-            For Each g2 As Graph_UC In g.GetGraphs
-                GraphsAndChildren.Add(counterAnimate, g2)
-                counterAnimate += 1
-            Next
+            If g IsNot Nothing Then
+                For Each g2 As Graph_UC In g.GetGraphs
+                    GraphsAndChildren.Add(counterAnimate, g2)
+                    counterAnimate += 1
+                Next
+            End If
         Next
 
         'Add graphs to animation and time lists if applicable
@@ -464,6 +467,7 @@ Friend Class GraphTiler_UC
 
         Next
 
+        If ControllerGraph IsNot Nothing Then RemoveHandler ControllerGraph.AnimationStepped, AddressOf graphAnimated
         ControllerGraph = Nothing
 
         If gListAnimate.Count > 0 Then
@@ -478,7 +482,12 @@ Friend Class GraphTiler_UC
                     ' not keep insertion order, so the graph first read as the controller depends
                     ' on the key order of gListAnimate.
                     If ControllerGraph.AnimationType = paramValEnum.paramValAnimateOutfile And g.AnimationType = paramValEnum.paramValAnimateSolver Then
-                        ControllerGraph.GraphsToAnimate.Add(ControllerGraph)
+                        g.GraphsToAnimate.Clear()
+                        For Each og As Graph_UC In ControllerGraph.GraphsToAnimate
+                            g.GraphsToAnimate.Add(og)
+                        Next
+                        g.GraphsToAnimate.Add(ControllerGraph)
+                        ControllerGraph.GraphsToAnimate.Clear()
                         ControllerGraph = g
                     Else
                         ControllerGraph.GraphsToAnimate.Add(g)

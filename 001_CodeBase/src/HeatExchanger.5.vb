@@ -125,11 +125,11 @@ Partial Friend Class HeatExchanger
 			Case 115 'Base Area Type and Value
 				With Me
 					Select Case .mvarBaseAreaType
-						' Types 2 and 3 both show the stored area with its unit.
+						' Type 2 shows the stored area and type 3 the stored diameter, each with its unit.
 						Case 2
 							ClipSB.Append(vbTab & ToSTR(.mvarBaseAreaValue) & vbTab & GetCustomDisplayUnit(1, .mvarBaseAreaUnits).Trim)
 						Case 3
-							ClipSB.Append(vbTab & ToSTR(.mvarBaseAreaValue) & vbTab & GetCustomDisplayUnit(1, .mvarBaseAreaUnits).Trim)
+							ClipSB.Append(vbTab & ToSTR(.mvarBaseAreaValue) & vbTab & GetCustomDisplayUnit(10, .mvarBaseAreaUnits).Trim)
 						Case 0
 							' The pipe choices carry no value, so the trailing tab leaves the unit
 							' cell empty.
@@ -267,8 +267,8 @@ Partial Friend Class HeatExchanger
 				End If
 			Case 135 'Pct Dep Values
 				If ShowTransientFeatures() Then
-					' Zero means Yes here; any other value shows No.
-					If PctDependentValues = 0 Then	'yes
+					' Any nonzero value means Yes here; zero shows No.
+					If PctDependentValues <> 0 Then	'yes
 						ClipSB.Append(vbTab & "Yes")
 					Else
 						ClipSB.Append(vbTab & "No")
@@ -276,13 +276,17 @@ Partial Friend Class HeatExchanger
 				End If				
 			Case 136 'Transient Special Conditions
 				If ShowTransientFeatures() Then
-					' Only 0 and 1 write a cell here. Any other value appends nothing, though
-					' GetMDParameterValue gives 2 and -1 labels.
+					' 0, 1, 2 and -1 write a cell here, with the labels GetMDParameterValue
+					' gives. Any other value appends nothing.
 					Select Case TransientSpecialCondition
 						Case 0 'None
 							ClipSB.Append(vbTab & "None")
 						Case 1 'Ignore Transient
 							ClipSB.Append(vbTab & "Ignore Transient")
+						Case 2 'Infinite Pipe
+							ClipSB.Append(vbTab & "Infinite Pipe")
+						Case -1
+							ClipSB.Append(vbTab & "N/A")
 					End Select
 				End If
 			Case 137 'Repeat Transient ?
@@ -456,7 +460,7 @@ Partial Friend Class HeatExchanger
 						Case 2
 							Return ToSTR(.mvarBaseAreaValue) & " " & GetCustomDisplayUnit(1, .mvarBaseAreaUnits).Trim
 						Case 3
-							Return ToSTR(.mvarBaseAreaValue) & " " & GetCustomDisplayUnit(1, .mvarBaseAreaUnits).Trim
+							Return ToSTR(.mvarBaseAreaValue) & " " & GetCustomDisplayUnit(10, .mvarBaseAreaUnits).Trim
 						Case 0
 							Return "Upstream Pipe"
 						Case 1
@@ -713,7 +717,7 @@ Partial Friend Class HeatExchanger
 				End If
 			Case 135 'Pct Dep Values
 				If ShowTransientFeatures() Then
-					If PctDependentValues = 0 Then	'yes
+					If PctDependentValues <> 0 Then	'yes
 						Return "Yes"
 					Else
 						Return "No"

@@ -285,6 +285,51 @@ Public Class GraphResultsTests
         Assert.Equal(0.340048, Composite.Last().Values(0), 5)
     End Sub
 
+    ' Compressors J3 and J5 (each 0.5 - 0.04 Q^2 psid, Q in lbm/hr) in series from J2 (14.7 psia)
+    ' through pipes 2, 3 and 4 to J1 (15.0 psia), as a Series (Composite) curve: each carries the
+    ' whole flow, so the Generation Details give each 100 percent of it and the point's flow,
+    ' 1E-4 lbm/sec first (0.36 lbm/hr, 0.494816 psid each, 0.989632 together).
+    <Fact>
+    Public Sub SeriesCompositeDetailsGiveEachCompressorTheWholeFlow()
+        BuildTwoPressureModel(15.0!)
+        Dim Api As New AFTAPI.AFTAPIService
+        Assert.Equal("", Api.AFTAPIAddJctByCoords(JunctionTypeEnum.PUMP, 3, 250, 300))
+        Assert.Equal("", Api.AFTAPIAddJctByCoords(JunctionTypeEnum.PUMP, 5, 250, 500))
+        Assert.Equal("", Api.AFTAPIAddPipe(2, 2, 3))
+        Assert.Equal("", Api.AFTAPIAddPipe(3, 3, 5))
+        Assert.Equal("", Api.AFTAPIAddPipe(4, 5, 1))
+        AutoConnectAll(False)
+        For p As Integer = 2 To 4
+            PipeObj(p).LengthUnits = "feet" : PipeObj(p).AddLengthSegment(500) : PipeObj(p).IDUnits = "feet" : PipeObj(p).ID = 0.05 : PipeObj(p).IsPipeDefined(True)
+        Next
+        For Each J As Integer In {JctIndexFromTag(3), JctIndexFromTag(5)}
+            With JctObj(J).JPump
+                .PumpType = 0 : .Speed = 1 : .AddPumpConfig() : .CurrentConfig = 1
+                .FlowType = 1 : .FlowUnits = "lbm/hr" : .PressureType = 1 : .PressureUnits = "psid"
+                .PumpConfig(1).CurveFitConstant(0) = 0.5 : .PumpConfig(1).CurveFitConstant(2) = -0.04
+            End With
+            JctObj(J).IsJctDefined(False, False)
+        Next
+        RunAndShowGraphs()
+        With FORMGraphData
+            .tab_Specs.SelectedTabPage = .tab_PvS
+            .cmb_PvSCurveType.SelectedIndex = .cmb_PvSCurveType.FindStringExact("Series (Composite)")
+            .chklst_PvSMultiplePumps.SetItemChecked(0, True)
+            .chklst_PvSMultiplePumps.SetItemChecked(1, True)
+            .opt_PvSFlowRangeUser.Checked = True
+            .txt_PvSFlowStart.Text = "0.0001"
+            .txt_PvSFlowEnd.Text = "0.0006"
+            .cmb_PvSDataPoints.SelectedIndex = .cmb_PvSDataPoints.FindStringExact("6")
+            .btn_Apply.PerformClick()
+        End With
+        Assert.Empty(Dialogs.Messages)
+        Assert.Equal(0.989632, Points(FORMGraph.GRA_Data.Series.Cast(Of DevExpress.XtraCharts.Series)().Single(Function(s) s.LegendText = "COMP")).First().Values(0), 5)
+        For Each Tag As String In {"J3", "J5"}
+            Assert.Matches(Tag & "\t.*\tPercent of total flow = 100.0", FORMGraph.GenerationDetails)
+            Assert.Contains("Pump " & Tag & ", Flow =1.000E-04 lbm/sec,", FORMGraph.GenerationDetails)
+        Next
+    End Sub
+
     ' The main window's Show Junctions and Legend items, for the graph in front (the profile of
     ' pipes 2 and 3 with J1, J3 and J2 on it): each click hides, then shows again, the junction
     ' lines and labels or the legend, as the graph's own toolbar buttons do.
@@ -481,6 +526,36 @@ Public Class GraphResultsTests
         FORMMenus.tb_gr_Load.PerformClick()
         Assert.Equal({"0@14.8", "1000@14.7"}, Saved)
         Assert.Equal(Saved, Curve())
+    End Sub
+
+    ' P1 moved by Move to Folder > <New Folder> into F1, then F2 and on to F11, the model saved
+    ' as, New, and opened again: the twelve folders come back in the order the list showed.
+    <Fact>
+    Public Sub GraphListKeepsTheOrderOfTwelveFoldersOnReopen()
+        BuildTwoPressureModel()
+        RunAndShowGraphs()
+        ProfileOf(0)
+        FORMGraphData.btn_Apply.PerformClick()
+        For i As Integer = 0 To 11
+            Dim Name As String = If(i = 0, "P1", "F" & i)
+            Dialogs.Answer(Of NameForm)(Sub(f)
+                                            f.TXT_Name.Text = Name
+                                            f.DialogResult = DialogResult.OK
+                                        End Sub)
+            If i = 0 Then FORMMenus.tb_gr_Create.PerformClick() : Continue For
+            FORMMDI.GraphList.lst_Current.SelectedNode = FindTreeNodeByText(FORMMDI.GraphList.lst_Current, "P1")
+            CType(FORMMenus.tb_gr_MovetoGroup, C1.Win.C1Command.C1CommandMenu).CommandLinks.Cast(Of C1.Win.C1Command.C1CommandLink)().Last().Command.PerformClick()
+        Next
+        Dim Folders = Function() FORMMDI.GraphList.lst_Current.Nodes.Cast(Of TreeNode)().Select(Function(n) n.Text).ToList()
+        Dim Shown As List(Of String) = Folders()
+        Dim ModelFile As String = TempFile("Folders.aro")
+        Dialogs.AnswerFile(ModelFile)
+        FORMMDI.MNU_FileSaveAs()
+        FORMMDI.MNU_FileNew()
+        Dialogs.AnswerFile(ModelFile)
+        FORMMDI.MNU_FileOpenProject()
+        Assert.Equal(12, Shown.Count)
+        Assert.Equal(Shown, Folders())
     End Sub
 
     ' Profile of pipe 1 (1000 ft, 14.8 to 14.7 psia): Edit > Copy X-Y Data puts the graph's
@@ -740,5 +815,27 @@ Public Class GraphResultsTests
         GetType(Control).GetMethod("OnMouseUp", Hidden).Invoke(Lone, {New MouseEventArgs(MouseButtons.Left, 1, 20, 10, 0)})
         TabMenu(Lone, "Close Active Tab")
         Assert.Equal({"PipeThree", "PipeOne"}, FormGraphTabber.TabbedView1.Documents.Select(Function(d) CType(d.Control, GraphTilerUC).ActiveGraph.GraphGraphset.Name))
+    End Sub
+
+    ' Format Plot Lines on the profile of pipe 2: the dialog's Reset and then Default leave its
+    ' line solid, as it was drawn and as the default is.
+    <Fact>
+    Public Sub PlotLinesResetAndDefaultLeaveTheLineSolid()
+        RunBranchPath()
+        ProfileOf(1)
+        FORMGraphData.btn_Apply.PerformClick()
+        Dim Style = Function() CType(FORMGraph.GRA_Data.Series(0).View, DevExpress.XtraCharts.SwiftPlotSeriesView).LineStyle.DashStyle
+        Assert.Equal(DevExpress.XtraCharts.DashStyle.Solid, Style())
+        Dim AfterReset As DevExpress.XtraCharts.DashStyle
+        Dialogs.Answer(Of GraphFmtSeries)(Sub(f)
+                                              f.btnReset.PerformClick()
+                                              AfterReset = Style()
+                                              f.btnDefault.PerformClick()
+                                              f.btnOK.PerformClick()
+                                          End Sub)
+        Dim Format As ToolStripDropDownItem = CType(ToolbarItem(FORMGraph.tsb_Graph_Results.Items, FORMGraph.cmFormat), ToolStripDropDownItem)
+        ToolbarItem(Format.DropDownItems, FORMGraph.tb_gr_FmtPlotLines).PerformClick()
+        Assert.Equal(DevExpress.XtraCharts.DashStyle.Solid, AfterReset)
+        Assert.Equal(DevExpress.XtraCharts.DashStyle.Solid, Style())
     End Sub
 End Class
