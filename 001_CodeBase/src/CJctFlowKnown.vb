@@ -1595,18 +1595,10 @@ Friend Class CJctFlowKnown
                 ClipString = ClipString & vbTab & Trim(JctCostDBDesc)
 
             Case JCTOBJBUTPERIODIC
-                If Periodic <> 0 Then
-                    ClipString = ClipString & vbTab & "Yes"
-                Else
-                    ClipString = ClipString & vbTab & "No"
-                End If
+                ClipString = ClipString & vbTab & GetAppliedYesNo(Periodic)
 
             Case JCTOBJBUTSINE
-                If ChoppedSine <> 0 Then
-                    ClipString = ClipString & vbTab & "Yes"
-                Else
-                    ClipString = ClipString & vbTab & "No"
-                End If
+                ClipString = ClipString & vbTab & GetAppliedYesNo(ChoppedSine)
 
             Case JCTOBJBUTFREQUENCY
                 ClipString = ClipString & vbTab & ToSTR(Frequency)
