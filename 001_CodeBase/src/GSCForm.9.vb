@@ -248,12 +248,7 @@ NextOuterK:
                                     Loop
                                     .TextMatrix(i, 4) = GetGSCGoalText(ObjType, GoalIndex)  'only one possible
                                     .Cell(CellPropertySettings.flexcpData, i, 4, i, 4) = "1"
-                                    Dim tempIntUnitType As Integer = GetGSCGoalUnitType(ObjType, GoalIndex, False)
-                                    If tempIntUnitType >= 0 Then
-                                        .TextMatrix(i, 7) = COMPDATA.ParameterData.PreferredUnits(tempIntUnitType)
-                                    Else
-                                        .TextMatrix(i, 7) = "None"
-                                    End If
+                                    .TextMatrix(i, 7) = GoalUnitsText(GetGSCGoalUnitType(ObjType, GoalIndex, False))
                                     .Cell(CellPropertySettings.flexcpData, i, 7, i, 7) = "1"
                                     .TextMatrix(i, 5) = GreaterConstant
                                     .Cell(CellPropertySettings.flexcpData, i, 5, i, 5) = "1"
@@ -276,12 +271,7 @@ NextOuterK:
                                     ObjType = -1
                                     .TextMatrix(i, 4) = GetGSCGoalText(ObjType, 0)  'only one possible
                                     .Cell(CellPropertySettings.flexcpData, i, 4, i, 4) = "1"
-                                    Dim tempIntUnitType As Integer = GetGSCGoalUnitType(ObjType, 0, False)
-                                    If tempIntUnitType >= 0 Then
-                                        .TextMatrix(i, 7) = COMPDATA.ParameterData.PreferredUnits(tempIntUnitType)
-                                    Else
-                                        .TextMatrix(i, 7) = "None"
-                                    End If
+                                    .TextMatrix(i, 7) = GoalUnitsText(GetGSCGoalUnitType(ObjType, 0, False))
                                     .Cell(CellPropertySettings.flexcpData, i, 7, i, 7) = "1"
                                     .TextMatrix(i, 5) = EqualConstant
                                     .Cell(CellPropertySettings.flexcpData, i, 5, i, 5) = "0"
@@ -311,12 +301,7 @@ NextOuterK:
                             ' The unit type depends on whether the row is a differential goal. A
                             ' negative unit type means the goal has no unit, and the column shows
                             ' "None".
-                            Dim tempIntUnitType As Integer = GetGSCGoalUnitType(k, GoalNum2, IsDifferentialGoal(i))
-                            If tempIntUnitType >= 0 Then
-                                .TextMatrix(i, 7) = COMPDATA.ParameterData.PreferredUnits(tempIntUnitType) 'always store in SI units
-                            Else
-                                .TextMatrix(i, 7) = "None"
-                            End If
+                            .TextMatrix(i, 7) = GoalUnitsText(GetGSCGoalUnitType(k, GoalNum2, IsDifferentialGoal(i))) 'always store in SI units
                             If GetGSCGoalInOutType(k, GoalNum2) = True Then
                                 .TextMatrix(i, 9) = InletConstant
                                 .Cell(CellPropertySettings.flexcpData, i, 9, i, 9) = "1"
@@ -342,12 +327,7 @@ NextOuterK:
                             Loop
                             .TextMatrix(i, 4) = GetGSCGoalText(k, GoalNum)  'only one possible
                             .Cell(CellPropertySettings.flexcpData, i, 4, i, 4) = "1"
-                            Dim tempIntUnitType As Integer = GetGSCGoalUnitType(k, GoalNum, IsDifferentialGoal(i))
-                            If tempIntUnitType >= 0 Then
-                                .TextMatrix(i, 7) = COMPDATA.ParameterData.PreferredUnits(tempIntUnitType) 'always store in SI
-                            Else
-                                .TextMatrix(i, 7) = "None"
-                            End If
+                            .TextMatrix(i, 7) = GoalUnitsText(GetGSCGoalUnitType(k, GoalNum, IsDifferentialGoal(i))) 'always store in SI
                             If GetGSCGoalInOutType(k, GoalNum) = True Then
                                 .TextMatrix(i, 9) = InletConstant
                                 .Cell(CellPropertySettings.flexcpData, i, 9, i, 9) = "1"
@@ -385,12 +365,7 @@ NextOuterK:
                             Loop
                             .TextMatrix(i, 4) = GetGSCGoalText(ObjType, GoalNum2)  'only one possible
                             .Cell(CellPropertySettings.flexcpData, i, 4, i, 4) = "1"
-                            Dim tempIntUnitType As Integer = GetGSCGoalUnitType(ObjType, GoalNum2, IsDifferentialGoal(i))
-                            If tempIntUnitType >= 0 Then
-                                .TextMatrix(i, 7) = COMPDATA.ParameterData.PreferredUnits(tempIntUnitType) 'always store in SI units
-                            Else
-                                .TextMatrix(i, 7) = "None"
-                            End If
+                            .TextMatrix(i, 7) = GoalUnitsText(GetGSCGoalUnitType(ObjType, GoalNum2, IsDifferentialGoal(i))) 'always store in SI units
                             If GetGSCGoalInOutType(ObjType, GoalNum2) = True Then
                                 .TextMatrix(i, 9) = InletConstant
                                 .Cell(CellPropertySettings.flexcpData, i, 9, i, 9) = "1"
@@ -430,12 +405,7 @@ NextOuterK:
                             ObjType = COMPDATA.GetJctTypeFromName(.TextMatrix(i, 3))
                     End Select
                     GoalNum = GetGSCGoalIndexFromText(ObjType, ComboText)
-                    Dim tempIntUnitType As Integer = GetGSCGoalUnitType(ObjType, GoalNum, IsDifferentialGoal(i))
-                    If tempIntUnitType >= 0 Then
-                        .TextMatrix(i, 7) = COMPDATA.ParameterData.PreferredUnits(tempIntUnitType)
-                    Else
-                        .TextMatrix(i, 7) = "None"
-                    End If
+                    .TextMatrix(i, 7) = GoalUnitsText(GetGSCGoalUnitType(ObjType, GoalNum, IsDifferentialGoal(i)))
                     ' The inlet flag is set only when the chosen goal has an in/out side. For a
                     ' differential goal the second end point gets the same flag.
                     If GetGSCGoalInOutType(ObjType, GoalNum) = True Then
@@ -468,12 +438,7 @@ NextOuterK:
                             GoalNum = GoalNum + 1
                         Loop
                         .TextMatrix(i, 4) = GetGSCGoalText(k, GoalNum)
-                        Dim tempIntUnitType As Integer = GetGSCGoalUnitType(k, GoalNum, IsDifferentialGoal(i))
-                        If tempIntUnitType >= 0 Then
-                            .TextMatrix(i, 7) = COMPDATA.ParameterData.PreferredUnits(tempIntUnitType)
-                        Else
-                            .TextMatrix(i, 7) = "None"
-                        End If
+                        .TextMatrix(i, 7) = GoalUnitsText(GetGSCGoalUnitType(k, GoalNum, IsDifferentialGoal(i)))
                     End If
             End Select
             ' This refits columns 2 through 13 after the goal row has changed.
@@ -486,5 +451,12 @@ NextOuterK:
         ' list; the goal value and weighting factor are typed.
         e.Handled = FilledGoalCol <> grdGoalColEnum.grdGoalColValue And FilledGoalCol <> grdGoalColEnum.grdGoalColWeightingFactors
     End Sub
+
+    ' The preferred units of a goal's unit type, or "None" for a goal that has no unit (a negative
+    ' unit type).
+    Private Function GoalUnitsText(ByVal UnitType As Integer) As String
+        If UnitType >= 0 Then Return COMPDATA.ParameterData.PreferredUnits(UnitType)
+        Return "None"
+    End Function
 
 End Class
