@@ -254,7 +254,7 @@ Friend Class InsulationEditListForm
                         .LBL_Text_1.Text = "Polynomial, " & GetInsulationPropertyText(propTypeIndex, True) & " (" & CurrentInsulationObj.PropertyUnits(propTypeIndex) & ") vs. " & TUnits
                         .LBL_Text_2.Text = GetInsulationPropertyText(propTypeIndex, True) & "(T) = a + bT + cT^2 + dT^3 + eT^4"
                         For i As Integer = 0 To CurrentInsulationObj.NumCurveFitConsts(propTypeIndex) - 1
-                            Select Case i
+                            Select Case i + 3
                                 Case 3
                                     .LBL_Text_3.Text = Chr(97 + i) & ": " & ToSTR(CurrentInsulationObj(propTypeIndex, i))
                                 Case 4
