@@ -33,6 +33,12 @@ Partial Module JUNCTION
         Call HideAllControlsinFrame(LocalForm, LocalFrame)
 
         Dim CurrentUnit As String
+        Select Case Index
+            Case 0
+                CurrentUnit = LocalForm.cCMB_EventValueUnits_FirstEvent.Text
+            Case 1
+                CurrentUnit = LocalForm.cCMB_EventValueUnits_SecondEvent.Text
+        End Select
 
 
         ' Every branch below only turns controls on (the Cv and Kv units combo is the one explicit
