@@ -276,6 +276,7 @@ ShowMessage:
 
         FileNumber = FreeFile()
         FileOpen(FileNumber, ImportFileName, OpenMode.Input, OpenAccess.Default, OpenShare.Shared)
+        Try
 
         If IgnoreFirstLine Then
             ReturnString = LineInput(FileNumber)
@@ -349,6 +350,11 @@ ShowMessage:
             .Row = 1
             .Visible = True
         End With
+        Catch
+            FileClose(FileNumber)
+            GRD_Data.Visible = True
+            Throw
+        End Try
 
         '############ Close the DAT File ############
         If TooManyDataFlag Then
@@ -586,9 +592,9 @@ ShowMessage:
         ' Up- and downstream ratios within 1% of each other are treated as equal and use the
         ' single-ratio form.
         If UpStreamAreaRatio > 0.99 * DownStreamAreaRatio And UpStreamAreaRatio < 1.01 * DownStreamAreaRatio Then
-            BaseK = (1 - UpStreamAreaRatio + Sqrt(EdgeCoefficient) * (1 - UpStreamAreaRatio) ^ 0.75) ^ 2 * UpStreamAreaRatio ^ (-2)
+            BaseK = (1 - UpStreamAreaRatio + Sqrt(EdgeCoefficient) * (1 - UpStreamAreaRatio) ^ 0.375) ^ 2 * UpStreamAreaRatio ^ (-2)
         Else
-            BaseK = (EdgeCoefficient * (1 - UpStreamAreaRatio) ^ 0.75 + (1 - DownStreamAreaRatio) ^ 2 + 2 * (1 - DownStreamAreaRatio) * Sqrt(EdgeCoefficient * (1 - UpStreamAreaRatio) ^ 0.375)) * UpStreamAreaRatio ^ (-2)
+            BaseK = (EdgeCoefficient * (1 - UpStreamAreaRatio) ^ 0.75 + (1 - DownStreamAreaRatio) ^ 2 + 2 * (1 - DownStreamAreaRatio) * Sqrt(EdgeCoefficient * (1 - UpStreamAreaRatio) ^ 0.75)) * UpStreamAreaRatio ^ (-2)
         End If
         ' localBaseAreaRatio scales K by its square; the default of 1 leaves BaseK unchanged.
         K_Orifice_RoundEdge = BaseK * localBaseAreaRatio ^ 2
