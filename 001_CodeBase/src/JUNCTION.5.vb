@@ -35,7 +35,7 @@ Partial Module JUNCTION
                         HeatTransfer = True
 
                     Case Else
-                        HeatTransfer = True
+                        HeatTransfer = False
 
                 End Select
 
@@ -605,7 +605,7 @@ Partial Module JUNCTION
             .BindEnd()
 
             If PreSelect Then
-                For ct = 1 To MaxJctLimit
+                For ct = 1 To Math.Min(MaxJctLimit, .AFTList.Count)
                     If temp > 0 Then
                         ' Item ct - 1 holds either the index or the number, depending on
                         ' ItemDataTag, and that value is what JctSelected is looked up with.
