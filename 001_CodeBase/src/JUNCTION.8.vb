@@ -291,7 +291,7 @@ Partial Module JUNCTION
         Err.Clear()
 
         ClipText = My.Computer.Clipboard.GetText
-        ClipText = ClipText.Trim
+        ClipText = ClipText.TrimEnd
 
         If Len(ClipText) = 0 Then '  no clip range
             Exit Sub
@@ -397,6 +397,7 @@ Partial Module JUNCTION
             Next
         End With
 
+        TempForm.Dispose()
         TempForm = Nothing
     End Sub
     '-----------------------------------------------------------------------------------
@@ -591,7 +592,7 @@ Partial Module JUNCTION
                     'if found row with Mult '1',then check cost in same row for a value,
                     'this will be the base cost
                     LocalMultCol = MultVal
-                    If Len(.get_TextMatrix(row, LocalMultCol)) > 0 Then
+                    If Len(.get_TextMatrix(row, LocalMultCol)) > 0 AndAlso CSingle(.get_TextMatrix(row, LocalMultCol), False, False) <> 0 Then
                         BaseCost = CSingle(.get_TextMatrix(row, LocalMultCol), False, False)
                         BaseRowIndex = row
                         Exit For
