@@ -572,6 +572,7 @@ End Function
 	  frmDiameter = New DiameterForm
 	  frmDiameter.LoadUserMats()
 	  Dim FoundFlag As Boolean
+	  Dim UpstreamMatFound As Boolean = False
 
 	  Dim tempStr As String = SourceForm.cLBL_ConnectedPipe_Upstream.Text
 	  Index = PipeIndexFromTag(CInteger(tempStr, False))
@@ -581,6 +582,7 @@ End Function
 	  If Index > 0 Then
 		  With frmDiameter
 			  FoundFlag = Change_ComboBox_ListIndex(.CMB_Material, PipeObj(Index).Material, False, False, False)
+			  UpstreamMatFound = FoundFlag
 			  If FoundFlag Then
 				  FoundFlag = Change_ComboBox_ListIndex(.CMB_Size, PipeObj(Index).Size, False, False, False)
 				  If FoundFlag Then
@@ -588,8 +590,9 @@ End Function
 				  End If
 			  End If
 		  End With
+	  End If
 
-	  Else
+	  If Not UpstreamMatFound Then
 		  '2- Select Last used material and size (from Parameter data)
 		  Dim LastUsedWasFound As Boolean = False
 		  If ParameterData.UseLastPipeAsDefault Then
@@ -639,6 +642,7 @@ End Function
 		  End If
 	  End If
 
+	  frmDiameter.Dispose()
 	  frmDiameter = Nothing
 
   End Sub
@@ -931,6 +935,7 @@ ChkJctNumReset:
 
 	  End If
 
+	  frmIcon.Dispose()
 
 	  System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
 
