@@ -8,6 +8,10 @@ Imports DevExpress.XtraEditors.Controls
 Imports DevExpress.XtraTab
 
 Friend Class MDIControls_Form
+
+    Private tabIcon As Icon = Nothing
+    Private tabBmp As Bitmap = Nothing
+
     Private Sub tabTop_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles tabTop.Resize
         Call resizeme()
     End Sub
@@ -65,9 +69,19 @@ Friend Class MDIControls_Form
                 Dim bmp As Bitmap = CType(tabTop.SelectedTabPage.Image.Clone, Bitmap)
                 If bmp Is Nothing Then
                 Else
-                    Me.Icon = System.Drawing.Icon.FromHandle(bmp.GetHicon())
+                    Dim hIcon As IntPtr = bmp.GetHicon()
+                    Dim oldIcon As Icon = tabIcon
+                    Using tmpIcon As Icon = System.Drawing.Icon.FromHandle(hIcon)
+                        tabIcon = CType(tmpIcon.Clone, Icon)
+                    End Using
+                    Me.Icon = tabIcon
+                    If oldIcon IsNot Nothing Then oldIcon.Dispose()
+                    Dim oldBmp As Bitmap = tabBmp
+                    tabBmp = bmp
                     FORMMDI.DockLayer.DockPanelScenario.Appearance.Image = bmp
                     FORMMDI.DockLayer.DockPanelScenario.Appearance.Options.UseImage = True
+                    If oldBmp IsNot Nothing Then oldBmp.Dispose()
+                    DestroyIcon(hIcon)
                 End If
             End If
         Catch ex As Exception
