@@ -29,7 +29,10 @@ Public Class MDIFormDockLayer
     Dim rect As New Rectangle(Me.TabbedView1.Bounds.Width, 0, Me.Width - Me.TabbedView1.Bounds.Width, 2)
 
     e.Graphics.FillRectangle(br, e.ClipRectangle)
-    e.Graphics.FillRectangle(New SolidBrush(FORMMDI.MDIBackColorLight), rect)
+    br.Dispose()
+    Using sb As New SolidBrush(FORMMDI.MDIBackColorLight)
+      e.Graphics.FillRectangle(sb, rect)
+    End Using
   End Sub
 
   ''' <summary>
