@@ -91,7 +91,7 @@ Partial Public Class MDI_Form
                     zoomok = True
                 End If
                 If i < 0 Then
-                    vw.DocScale = 0.1
+                    vw.DocScale = 0.05
                     zoomok = True
                 End If
                 i = i - 1
@@ -124,6 +124,7 @@ Partial Public Class MDI_Form
     Private Sub mnuAddRemoveButtons_Click(ByVal sender As Object, ByVal e As C1.Win.C1Command.ClickEventArgs) Handles mnuAddRemoveButtons.Click
         Dim cuz As New C1CustomizerForm
         cuz.ShowDialog(Me)
+        cuz.Dispose()
     End Sub
 
 End Class
