@@ -844,7 +844,7 @@ Partial Public Class MDI_Form
                         ' Each click changes the size by one point and keeps the family and style,
                         ' so 9 pt becomes 10 pt.
                         VisualOutput.Font = New Font(VisualOutput.Font.FontFamily, VisualOutput.Font.SizeInPoints + 1, VisualOutput.Font.Style)
-                    Else
+                    ElseIf VisualOutput.Font.SizeInPoints > 1 Then
                         VisualOutput.Font = New Font(VisualOutput.Font.FontFamily, VisualOutput.Font.SizeInPoints - 1, VisualOutput.Font.Style)
                     End If
                     DisplayVisualReport(True, -1)
@@ -963,7 +963,7 @@ Partial Public Class MDI_Form
 
         ' ChangeMenus gets the window that is active after any restore above, so the menus match
         ' the window the user ends up in.
-        If Not oComm.Name = FORMMenus.tb_Analysis_RunModel.Name Then
+        If Not oComm.Name = FORMMenus.tb_Analysis_RunModel.Name And Not oComm.Name = FORMMenus.tb_Common_Run.Name Then
             'Can now run model without being the active window - window is disabled
             'if this were called it would kill the disabled status.
             ChangeMenus(CInt(FORMMDI.PrimaryWindowActive))
