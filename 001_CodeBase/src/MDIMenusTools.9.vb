@@ -70,7 +70,7 @@ Partial Public Class MDI_Form
 
     Private Sub ts_Main_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles ts_Main.Paint
         ' draws line at the bottom of toolstrip to bring out rounded corners of docking tabs
-        e.Graphics.DrawLine(Pens.DarkGray, ts_Main.Left, e.ClipRectangle.Bottom - 1, ts_Main.Width, e.ClipRectangle.Bottom - 1)
+        e.Graphics.DrawLine(Pens.DarkGray, 0, ts_Main.Height - 1, ts_Main.Width, ts_Main.Height - 1)
     End Sub
 #End Region ' Method events and overrides
 End Class
