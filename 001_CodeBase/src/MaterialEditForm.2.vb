@@ -126,6 +126,12 @@ Partial Friend Class MaterialEditForm
         End With
 
         success = PipeMatSize.ModifyFrictionDataSet(OldFSName, NewFSName, FormUnitValue, FormUnitString, NewFSType)
+        If Not success Then
+            System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+            ErrMsg = "An unknown error occurred changing the Friction Data Set: " & OldFSName
+            MsgBox(ErrMsg, MsgBoxStyle.Information, AFTAppName)
+            GoTo Skip_Edit
+        End If
 
         'ALSO MODIFY THE LISTVIEW, SINCE ITEMS CHANGE, NOT JUST THE FIRST ONE
         With LVW_FrictionDataSets.SelectedItems(0)
@@ -150,6 +156,7 @@ Partial Friend Class MaterialEditForm
         DBChanged = True
 
 Skip_Edit:
+        Frm.Dispose()
 
     End Sub
 
