@@ -151,6 +151,8 @@ Partial Friend Class MaterialEditForm
             RawDataSet = Nothing
         End With
 
+        frm.Dispose()
+
     End Sub
 
     Private Sub BTN_Help_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_Help.Click
@@ -167,6 +169,7 @@ Partial Friend Class MaterialEditForm
         Cursor.Current = Cursors.WaitCursor
         Dim frm As New ImportMaterialForm
         frm.ShowDialog()
+        frm.Dispose()
 
         LoadUserMaterial()
         Me.DBChanged = True
@@ -263,6 +266,7 @@ Partial Friend Class MaterialEditForm
 
         End With
 
+        frm.Dispose()
         pipeObj = Nothing
 
     End Sub
@@ -349,6 +353,8 @@ Partial Friend Class MaterialEditForm
                 Me.DBChanged = True
             End If
         End With
+
+        frm.Dispose()
 
         pipe = Nothing
 
