@@ -39,6 +39,8 @@ Partial Friend Class MaterialEditForm
             ' first used property can write its header there instead of leaving a blank top row.
             .Rows = 1
             .Cols = 2
+            .TextMatrix(0, 0) = ""
+            .TextMatrix(0, 1) = ""
             .FixedRows = 0
 
             'Add material names to the material list.
