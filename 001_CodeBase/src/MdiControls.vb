@@ -10,6 +10,8 @@ Public Class MDIControls
     ''' </summary>
     Friend Property ShowHint As RENVEVIADock.Docking.DockState
 
+    Private tabIcon As System.Drawing.Icon
+
     Private Sub tabTop_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles tabTop.Resize
         resizeme()
     End Sub
@@ -65,7 +67,13 @@ Public Class MDIControls
             Dim temp_bitmap As Bitmap = DirectCast(tabTop.SelectedTabPage.Image.Clone(), Bitmap)
             If temp_bitmap Is Nothing Then
             Else
-                Me.Icon = System.Drawing.Icon.FromHandle(temp_bitmap.GetHicon())
+                Dim hIcon As IntPtr = temp_bitmap.GetHicon()
+                Dim newIcon As System.Drawing.Icon = DirectCast(System.Drawing.Icon.FromHandle(hIcon).Clone(), System.Drawing.Icon)
+                temp_bitmap.Dispose()
+                Me.Icon = newIcon
+                If tabIcon IsNot Nothing Then tabIcon.Dispose()
+                tabIcon = newIcon
+                DestroyIcon(hIcon)
             End If
         Catch ex As Exception
         End Try
