@@ -127,7 +127,10 @@ Friend Class SourceList
     End Function
 
     Public Sub Clear() Implements IList.Clear
-        Me.SourceInfoList.Clear()
+        For Each itm As ModelDiagnostics_Form.MainSourceNodesEnum In Me.SourceInfoList.Keys
+            Me.SourceInfoList(itm).Clear()
+            Me.HighestImpactList(itm) = ModelDiagnostics_Form.ImpactEnum.None
+        Next
     End Sub
 
     Public Function IndexOf(value As Object) As Integer Implements IList.IndexOf
