@@ -6,10 +6,12 @@ Friend Class NameForm
 	
 	Public CharsNotAllowed As String
     Public DontAllowOnlyNumeric As Boolean
+    Private ContactMode As Boolean
 	
 	Sub ShowContactForm(ByRef LocalParentForm As System.Windows.Forms.Form)
         If EXE_Mode Then On Error Resume Next
 
+        ContactMode = True
         BTN_OK.Top = TXT_Phone.Top + TXT_Phone.Height + 5
         BTN_Cancel.Top = TXT_Phone.Top + TXT_Phone.Height + 5
         Call SetFormHeight(Me, BTN_OK, 10)
@@ -85,12 +87,13 @@ Friend Class NameForm
 
     Private Sub NameForm_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
         Call SetFonts(Me)
-        DontAllowOnlyNumeric = False
-        LBL_Phone.Visible = False
-        TXT_Phone.Visible = False
-        LBL_Location.Visible = False
-        TXT_Location.Visible = False
-        Call SetFormHeight(Me, pnlOK, 10)
+        If Not ContactMode Then
+            LBL_Phone.Visible = False
+            TXT_Phone.Visible = False
+            LBL_Location.Visible = False
+            TXT_Location.Visible = False
+            Call SetFormHeight(Me, pnlOK, 10)
+        End If
     End Sub
 
 End Class
