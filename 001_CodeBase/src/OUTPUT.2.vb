@@ -3035,7 +3035,7 @@ Partial Module OUTPUT
                     Hobj.OutputCtrlName = "Log Mean Temperature Difference"
                     Hobj.SetHeaderText("LMTD")
                     Hobj.Description = "Log Mean Temperature Difference between two sides of heat exchanger"
-                    Hobj.UnitType = enumUnitType.utTemperature
+                    Hobj.UnitType = enumUnitType.utTemperature_Drop
                     If ComplexityLevel >= 100 Then Hobj.DisplayStatus = -1
                 Case 18
                     Hobj.OutputCtrlName = "Type of Heat Exchanger"
