@@ -232,12 +232,12 @@ Partial Module OUTPUT
                 ' The form font takes the label's face and size, and carries over its bold and
                 ' italic state.
                 .Font = New System.Drawing.Font(.LBL_TimeStep.Font.Name, .Font.Size, .Font.Style, .Font.Unit, .Font.GdiCharSet, .Font.GdiVerticalFont)
-                If .LBL_TimeStep.Font.Style = System.Drawing.FontStyle.Bold Then
+                If (.LBL_TimeStep.Font.Style And System.Drawing.FontStyle.Bold) = System.Drawing.FontStyle.Bold Then
                     .Font = New System.Drawing.Font(.Font, .Font.Style Or System.Drawing.FontStyle.Bold)
                 Else
                     .Font = New System.Drawing.Font(.Font, .Font.Style And Not System.Drawing.FontStyle.Bold)
                 End If
-                If .LBL_TimeStep.Font.Style = System.Drawing.FontStyle.Italic Then
+                If (.LBL_TimeStep.Font.Style And System.Drawing.FontStyle.Italic) = System.Drawing.FontStyle.Italic Then
                     .Font = New System.Drawing.Font(.Font, .Font.Style Or System.Drawing.FontStyle.Italic)
                 Else
                     .Font = New System.Drawing.Font(.Font, .Font.Style And Not System.Drawing.FontStyle.Italic)
@@ -253,6 +253,7 @@ Partial Module OUTPUT
             ' skips it.
             For i = 0 To TransientControl.TotalTimeSteps Step TransientControl.Frequency
                 TempTimeStr = TimeString & FORMOutput.CurrentTimeText(i, True)
+                LongestTimeStringLength = Math.Max(LongestTimeStringLength, System.Windows.Forms.TextRenderer.MeasureText(TempTimeStr, FORMOutput.Font).Width)
             Next
 
             FORMOutput.LBL_TimeStep.Width = LongestTimeStringLength + 150
@@ -260,12 +261,12 @@ Partial Module OUTPUT
         ElseIf PrimaryWindowIndex = 5 Then    'VISUAL OUTPUT
             With FORMVisual
                 .Font = New System.Drawing.Font(.LBL_TimeStep.Font.Name, .Font.Size, .Font.Style, .Font.Unit, .Font.GdiCharSet, .Font.GdiVerticalFont)
-                If .LBL_TimeStep.Font.Style = System.Drawing.FontStyle.Bold Then
+                If (.LBL_TimeStep.Font.Style And System.Drawing.FontStyle.Bold) = System.Drawing.FontStyle.Bold Then
                     .Font = New System.Drawing.Font(.Font, .Font.Style Or System.Drawing.FontStyle.Bold)
                 Else
                     .Font = New System.Drawing.Font(.Font, .Font.Style And Not System.Drawing.FontStyle.Bold)
                 End If
-                If .LBL_TimeStep.Font.Style = System.Drawing.FontStyle.Italic Then
+                If (.LBL_TimeStep.Font.Style And System.Drawing.FontStyle.Italic) = System.Drawing.FontStyle.Italic Then
                     .Font = New System.Drawing.Font(.Font, .Font.Style Or System.Drawing.FontStyle.Italic)
                 Else
                     .Font = New System.Drawing.Font(.Font, .Font.Style And Not System.Drawing.FontStyle.Italic)
@@ -279,6 +280,7 @@ Partial Module OUTPUT
 
             For i = 0 To TransientControl.TotalTimeSteps Step TransientControl.Frequency
                 TempTimeStr = TimeString & FORMOutput.CurrentTimeText(i, True)
+                LongestTimeStringLength = Math.Max(LongestTimeStringLength, System.Windows.Forms.TextRenderer.MeasureText(TempTimeStr, FORMVisual.Font).Width)
             Next
 
             FORMVisual.LBL_TimeStep.Width = LongestTimeStringLength + 150
@@ -313,7 +315,10 @@ Partial Module OUTPUT
         Select Case TimeFormat
             Case 2
                 pos = InStr(TimeString_Renamed, "d", CompareMethod.Text) 'OK to leave
-                If pos > 0 Then DaysOut = CSingle(VB.Left(TimeString_Renamed, pos - 1), False, False)
+                If pos > 0 Then
+                    DaysOut = CSingle(VB.Left(TimeString_Renamed, pos - 1), False, False)
+                    TimeString_Renamed = RightX(TimeString_Renamed, pos)
+                End If
             Case 3
                 pos = InStr(TimeString_Renamed, "y", CompareMethod.Text) 'OK to leave
                 If pos > 0 Then
@@ -533,6 +538,7 @@ Partial Module OUTPUT
             End Try
 
         End If
+        OutputControlForm.Dispose()
 
     End Function
 
