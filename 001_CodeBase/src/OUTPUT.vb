@@ -253,7 +253,7 @@ Partial Module OUTPUT
         If EXE_Mode Then On Error Resume Next
         With LocalTab
             GetTabIndex = 0
-            For i As Integer = 1 To .TabPages.Count
+            For i As Integer = 0 To .TabPages.Count - 1
                 If Len(TabKey) > 0 Then
                     ' Caption matching is case-insensitive because of Option Compare Text.
                     If .TabPages.Item(i).Text = TabKey Then
