@@ -88,8 +88,10 @@ Partial Class Output_Form
                 ' A node reaching here has a parent that is not a level header, so it takes its
                 ' colour from its grandparent's header. Messages are expected to sit two levels
                 ' below a header, and unmatched grandparents leave the default colour.
-                If e.Node.ParentNode.ParentNode.GetDisplayText(0) = LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "ERROR") Or
-                        e.Node.ParentNode.ParentNode.GetDisplayText(0) = LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "CRITICAL WARNING") Or
+                If e.Node.ParentNode.ParentNode.GetDisplayText(0) = LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "ERROR") Then
+                    e.Appearance.ForeColor = Color.MediumVioletRed
+
+                ElseIf e.Node.ParentNode.ParentNode.GetDisplayText(0) = LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "CRITICAL WARNING") Or
                         e.Node.ParentNode.ParentNode.GetDisplayText(0) = LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "WARNING") Then
                     e.Appearance.ForeColor = Color.Red
 
@@ -181,8 +183,10 @@ Partial Class Output_Form
             If Not leveldone Then
                 ' Same grandparent rule as WarningCellStyle: the third level and below are
                 ' coloured from the grandparent header.
-                If focusedTreeList.FocusedNode.ParentNode.ParentNode.GetDisplayText(0) = LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "ERROR") Or
-                        focusedTreeList.FocusedNode.ParentNode.ParentNode.GetDisplayText(0) = LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "CRITICAL WARNING") Or
+                If focusedTreeList.FocusedNode.ParentNode.ParentNode.GetDisplayText(0) = LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "ERROR") Then
+                    focusedTreeList.ActiveEditor.ForeColor = Color.MediumVioletRed
+
+                ElseIf focusedTreeList.FocusedNode.ParentNode.ParentNode.GetDisplayText(0) = LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "CRITICAL WARNING") Or
                         focusedTreeList.FocusedNode.ParentNode.ParentNode.GetDisplayText(0) = LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "WARNING") Then
                     focusedTreeList.ActiveEditor.ForeColor = Color.Red
 
