@@ -69,12 +69,12 @@ Partial Module Optimization
 
     Public Function RecurringCostItem(ByRef InString As String) As Boolean
 
-        ' Only material and installation are non-recurring, and only maintenance and operation are
+        ' Only material and installation are non-recurring, and only maintenance, downtime and operation are
         ' recurring. Any other type is logged and the function returns False by default.
         Select Case GetObjectiveCostTypeFromName(InString, True)
             Case optobjCostTypeEnum.optobjCostTypeMaterial, optobjCostTypeEnum.optobjCostTypeInstallation
                 Return False
-            Case optobjCostTypeEnum.optobjCostTypeMaintenance, optobjCostTypeEnum.optobjCostTypeOperation
+            Case optobjCostTypeEnum.optobjCostTypeMaintenance, optobjCostTypeEnum.optobjCostTypeDowntime, optobjCostTypeEnum.optobjCostTypeOperation
                 Return True
             Case Else
                 WriteLog()
