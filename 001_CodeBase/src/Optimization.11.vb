@@ -428,7 +428,7 @@ Partial Module Optimization
             End If
 
             'Added on 9/10/2009.  Used to override search method by making upper bound for GSC the same value as lower bound.
-            If CommonNumbers.NearLong(GSCData.DOTCtrlData(21).ParamVal, True) <= 0 Then
+            If CommonNumbers.NearLong(OptimizationData.DOTCtrlData(21).ParamVal, True) <= 0 Then
                 IPRM(2) = -1
 
             End If
@@ -616,7 +616,7 @@ Partial Module Optimization
                 Dim NGMAX As Integer
 
                 'Then test to see what size we need
-                DOTSTR(NumDesignVariables, NumConstraints, Method, NRWK, NRWKMN, NRWKD, NRWMX, NRIWK, NSTORE, NGMAX, DesignVariableLowerBound(1), DesignVariableUpperBound(1), MAXINT, 0, IERR)
+                DOTSTR(NumDesignVariables, NumConstraints, Method, NRWK, NRWKMN, NRWKD, NRWMX, NRIWK, NSTORE, NGMAX, DesignVariableLowerBound(1), DesignVariableUpperBound(1), MAXINT, IERR, 0)
 
                 If IERR = 0 Then
                     NRWK = CommonNumbers.Maximum(NRWKD, NRWMX)
