@@ -406,9 +406,11 @@ Partial Module Optimization
                     IF1.ShowDialog()
 
                     If .Cancelled Then
+                        IF1.Dispose()
                         SetAndCheckJctCosts = -31
                         Exit Function
                     End If
+                    IF1.Dispose()
                 End With
             Else
                 With IF1
