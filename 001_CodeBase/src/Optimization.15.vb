@@ -317,6 +317,7 @@ Partial Module Optimization
                 InfoFrm.ShowDialog()
                 If .Cancelled Then
                     CheckForPipeCosts = -30
+                    InfoFrm.Dispose()
                     Exit Function
                 End If
             End With
@@ -338,6 +339,7 @@ Partial Module Optimization
         '* RETURN FUNCTION VALUE
         '********************************************************************************
 
+        InfoFrm.Dispose()
         CheckForPipeCosts = 0
     End Function
 
