@@ -582,7 +582,7 @@ Partial Module Optimization
             End If
             ' For the older file type and version checked here, Material is converted using the
             ' first size's MSize and MType.
-            If OrigFileAppNum = appNumbers.appNumberMercury And OrigFileVer <= 7 Then
+            If OrigFileAppNum = appNumbers.appNumberMercury And OrigFileVer <= 7 And Not numfound Then
                 With PipeSizeRange(NumberOfProjectPipeSizeRanges)
                     tempstring = .Material
                     ConvertOldAFTMaterial(tempstring, .DiscreteSizeList(1).MSize, .DiscreteSizeList(1).MType)
