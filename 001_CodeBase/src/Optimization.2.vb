@@ -441,6 +441,7 @@ Partial Module Optimization
         End With
 
         A1.ShowDialog()
+        A1.Dispose()
     End Sub
 
     ''' <summary>
