@@ -172,6 +172,6 @@ Partial Module Optimization
             For i = 1 To UBound(IPRM)
             Next
         End If
-        FileClose(fnum)
+        If ToFile Then FileClose(fnum)
     End Sub
 End Module
