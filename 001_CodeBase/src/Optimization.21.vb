@@ -372,8 +372,8 @@ Partial Module Optimization
                         ' is True.
                         If IsDifferential Then UnitType = 11
                     Case 7, 8, 11 : UnitType = 0 '"m"
-                    ' -1 marks a goal with no unit category, as the "Ratio" entries do.
-                    Case 12 : UnitType = -1
+                    ' Head gradient is head lost per length of pipe, in the head gradient units.
+                    Case 12 : UnitType = 30 '"m/m"
                     Case 9 : UnitType = 11 '"Pa"
                     Case 10 : UnitType = 13 '"m/m"
                     Case 13, 15, 17 : UnitType = 7 '"degC"
