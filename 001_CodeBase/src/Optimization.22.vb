@@ -781,8 +781,8 @@ Partial Module Optimization
 					GetObjectiveString = Format(LocalValue, "Standard")
 				Else
 					' This is only reached for magnitudes -2 to 1, so the zero count
-					' OrderMagnitude + 3 stays between 1 and 4.
-					GetObjectiveString = Format(LocalValue, "0." & "".PadRight(OrderMagnitude + 3, CChar("0")))
+					' 3 - OrderMagnitude stays between 2 and 5.
+					GetObjectiveString = Format(LocalValue, "0." & "".PadRight(3 - OrderMagnitude, CChar("0")))
 				End If
 			End If
 		Else
