@@ -97,7 +97,8 @@ Partial Module Optimization
             For i As Integer = 0 To NumGACtrlData
                 GACtrlData(i) = OtherOptInfo.GACtrlData(i)
             Next
-            ' InfoOnlyCostTypes is left as the new empty list from Initialize.
+            ' InfoOnlyCostTypes gets the source's entries in the new list from Initialize.
+            If OtherOptInfo.InfoOnlyCostTypes IsNot Nothing Then InfoOnlyCostTypes.AddRange(OtherOptInfo.InfoOnlyCostTypes)
             ' OptIterIsFunctionCall and ObjScaleFactor are not copied, so they keep this record's
             ' current values.
             CommonSizeGroupType = OtherOptInfo.CommonSizeGroupType
