@@ -233,7 +233,7 @@ Partial Module Optimization
                 Else
                     ComputeCostForDevicesCalculateEnergy = False
 
-                    If CostSettings.EnergyCostValue < 0 Then
+                    If CostSettings.EnergyCostValue <= 0 Then
                         ComputeCostForDevicesCalculateEnergy = True
                     ElseIf Not UnitsExist(CostSettings.EnergyCostUnits) Or Not UnitsExist(CostSettings.EnergyCostPerUnits) Then
                         ComputeCostForDevicesCalculateEnergy = True
@@ -554,6 +554,7 @@ Partial Module Optimization
 
         ' Restores the cursor saved before the checks began.
         System.Windows.Forms.Cursor.Current = SavedCursor
+        InfoForm.Dispose()
 
         CheckModelSetup = Diagnostic
 
