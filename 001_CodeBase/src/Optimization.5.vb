@@ -788,6 +788,8 @@ Partial Module Optimization
         ' This restores the cursor whether or not the form was shown.
         Cursor.Current = SaveCursor
 
+        MyInfoForm.Dispose()
+
         ' The flag sum is returned even when ShowInfoForm is False, so callers can act on the
         ' results without the dialog.
         CheckModelSetupNonCritical = ProblemCode
