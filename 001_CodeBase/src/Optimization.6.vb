@@ -982,7 +982,7 @@ Partial Module Optimization
             ElseIf CostSettings.CostDataType = optobjCategoryEnum.optobjCatEngineering Then
 
                 For i = 1 To NumFlds
-                    If FieldType(i) = CostTypes(1) Then
+                    If DispObjType(i) = CostTypes(1) Then
                         CostValueTotal = i
                         Exit For
                     End If
