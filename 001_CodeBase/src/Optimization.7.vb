@@ -27,6 +27,7 @@ Partial Module Optimization
         Dim ColText() As String
         Dim CT As optobjCostTypeEnum
         Dim numcostoffsets As Integer
+        Dim colIndex As Integer
 
 
         ' Every runtime error in this routine is suppressed regardless of mode, and execution
@@ -73,18 +74,21 @@ Partial Module Optimization
                 ReDim ColText(NumFittings)
                 ReDim ObjectType(NumFittings)
                 ReDim costTypeNum(NumFittings)
+                colIndex = 0
                 For FirstCostOffsetIndex = 1 To CurrPipe.NumCostTypeAmounts(COMPDATA.objtypesEnum.objtypePipe)
-                    ' Columns are placed by the cost type's position in this pipe's list. The
+                    ' Columns are placed by the cost type's position among this pipe's
+                    ' non-operation cost types. The
                     ' cells are later looked up by the cost-type value stored in costTypeNum.
                     CT = CurrPipe.CostType(FirstCostOffsetIndex)
                     If CT <> optobjCostTypeEnum.optobjCostTypeOperation Then
-                        ColText(FirstCostOffsetIndex) = LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Pipe", "", "", "", "") & vbCrLf & LanguageObj.GetLangString(LangGroupEnum.langgroupCOST_INFO, GetObjectiveCostTypeName(CT, False), "", "", "", "")
-                        ObjectType(FirstCostOffsetIndex) = COMPDATA.objtypesEnum.objtypePipe
-                        costTypeNum(FirstCostOffsetIndex) = CT
+                        colIndex = colIndex + 1
+                        ColText(colIndex) = LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Pipe", "", "", "", "") & vbCrLf & LanguageObj.GetLangString(LangGroupEnum.langgroupCOST_INFO, GetObjectiveCostTypeName(CT, False), "", "", "", "")
+                        ObjectType(colIndex) = COMPDATA.objtypesEnum.objtypePipe
+                        costTypeNum(colIndex) = CT
                         If found Then
-                            ColText(FirstCostOffsetIndex + numcostoffsets - 1) = LanguageObj.GetLangString(LangGroupEnum.langgroupCOST_INFO, "Fittings", "", "", "", "") & vbCrLf & LanguageObj.GetLangString(LangGroupEnum.langgroupCOST_INFO, GetObjectiveCostTypeName(CT, False), "", "", "", "")
-                            ObjectType(FirstCostOffsetIndex + numcostoffsets - 1) = COMPDATA.objtypesEnum.objtypeAddLoss
-                            costTypeNum(FirstCostOffsetIndex + numcostoffsets - 1) = CT
+                            ColText(colIndex + numcostoffsets - 1) = LanguageObj.GetLangString(LangGroupEnum.langgroupCOST_INFO, "Fittings", "", "", "", "") & vbCrLf & LanguageObj.GetLangString(LangGroupEnum.langgroupCOST_INFO, GetObjectiveCostTypeName(CT, False), "", "", "", "")
+                            ObjectType(colIndex + numcostoffsets - 1) = COMPDATA.objtypesEnum.objtypeAddLoss
+                            costTypeNum(colIndex + numcostoffsets - 1) = CT
                         End If
                     End If
                 Next FirstCostOffsetIndex
