@@ -318,8 +318,8 @@ Partial Module Optimization
     ''' <summary>
     ''' Copies a one-based array into a zero-based one (ShiftFromOneToZero True) or back. Element
     ''' i+1 of BaseOneArray pairs with element i of BaseZeroArray, so with UBound 5 and no
-    ''' ArraySize, entries 1..5 map to 0..4. Any exception inside the Try is swallowed, leaving the
-    ''' arrays as they were at that point.
+    ''' ArraySize, entries 1..5 map to 0..4. Any exception inside the Try is passed on to the
+    ''' caller, leaving the arrays as they were at that point.
     ''' </summary>
     Friend Sub ShiftArrayBase(Of T)(ByRef BaseOneArray() As T, ByRef BaseZeroArray() As T, ByVal ShiftFromOneToZero As Boolean, Optional ByVal ArraySize As Integer = 0)
 
@@ -358,6 +358,7 @@ Partial Module Optimization
                 BaseZeroArray = BaseOneArray
             End If
         Catch ex As Exception
+            Throw
         End Try
 
     End Sub
@@ -714,6 +715,7 @@ Partial Module Optimization
                     ' A response of 0 counts as cancel and returns before the pipe and junction
                     ' checks run.
                     If .ResponseYesorNo = 0 Then
+                        X1.Dispose()
                         ChkPipeAndJctCostDBs = -30
                         Exit Function
                     End If
@@ -725,6 +727,7 @@ Partial Module Optimization
                         Next j
 
                     End If
+                    X1.Dispose()
 
                 End With
 
@@ -794,6 +797,7 @@ Partial Module Optimization
                 X2.ShowDialog()
 
                 If .ResponseYesorNo = 0 Then
+                    X2.Dispose()
                     ChkPipeAndJctCostDBs = -30
                     Exit Function
                 End If
@@ -804,6 +808,7 @@ Partial Module Optimization
                     Next j
 
                 End If
+                X2.Dispose()
 
             End With
 
@@ -856,6 +861,7 @@ Partial Module Optimization
                 X3.ShowDialog()
 
                 If .ResponseYesorNo = 0 Then
+                    X3.Dispose()
                     ChkPipeAndJctCostDBs = -31
                     Exit Function
                 End If
@@ -865,6 +871,7 @@ Partial Module Optimization
                         JctObj(IList(j)).RemoveDisconnectedDBs(False)
                     Next j
                 End If
+                X3.Dispose()
 
             End With
 
