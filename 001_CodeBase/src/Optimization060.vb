@@ -68,6 +68,7 @@ Partial Module Optimization
                                 ' count of 3, while chosen size 2 gives -1.
                                 If LowIndx > 0 And HiIndx > 0 Then Exit For
                             Next Index1
+                            If LowIndx = 0 Then LowIndx = .NumDiscreteSizes + 1
                         End With
                         ' Zero means the continuous value was itself a discrete size.
                         If Found Then
@@ -76,9 +77,9 @@ Partial Module Optimization
                             ' A positive count is the number of sizes stepped up from the
                             ' continuous value, counting the chosen one. A negative count means
                             ' the chosen size lies below the continuous value. If the continuous
-                            ' value is above every entry, LowIndx stays 0 and the count is HiIndx
-                            ' + 1. If the chosen value matches no entry, HiIndx stays 0 and the
-                            ' count is -LowIndx.
+                            ' value is above every entry, LowIndx is one past the last entry and
+                            ' the count is negative. If the chosen value matches no entry, HiIndx
+                            ' stays 0 and the count is -LowIndx.
                             If HiIndx >= LowIndx Then
                                 PipeObj(j).DiaNumDiscreteFromCont = HiIndx - LowIndx + 1
                             Else
@@ -110,6 +111,7 @@ Partial Module Optimization
                                     If ContinuousDesignVariableValue(i) < .DiscreteWidthList(Index1).TrueDuctWidth And LowIndx = 0 Then LowIndx = Index1
                                     If LowIndx > 0 And HiIndx > 0 Then Exit For
                                 Next Index1
+                                If LowIndx = 0 Then LowIndx = .NumDiscreteWidths + 1
                             End With
                             If Found Then
                                 PipeObj(j).WidthNumDiscreteFromCont = 0
@@ -141,6 +143,7 @@ Partial Module Optimization
                                     If ContinuousDesignVariableValue(i) < .DiscreteHeightList(Index1).TrueDuctHeight And LowIndx = 0 Then LowIndx = Index1
                                     If LowIndx > 0 And HiIndx > 0 Then Exit For
                                 Next Index1
+                                If LowIndx = 0 Then LowIndx = .NumDiscreteHeights + 1
                             End With
                             If Found Then
                                 PipeObj(j).HeightNumDiscreteFromCont = 0
