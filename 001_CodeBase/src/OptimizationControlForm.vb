@@ -720,7 +720,7 @@ Friend Class OptimizationControlForm
 
         ' Setup SameAsParent menu items depending on whether Automated Sizing is ued or not
         ' Sets them up to be visible or not
-        If IsAutomatedSizingUsedAny() Then
+        If Not IsAutomatedSizingUsedAny() Then
             mOptimizationType.Visible = True
             mOptimizationType.Text = "Cost Calculations"
             mMethodsAndLimits.Visible = False ' The parent copies the cost sizing to both the new simulation and the sizing section
@@ -1721,7 +1721,11 @@ Friend Class OptimizationControlForm
                 COMPDATA.ScenarioMgr.Scenario(COMPDATA.ScenarioMgr.CurrentNumber).SetOptControlSameAsParent(0)
         End Select
         ' Shows whatever the call left in OptimizationData and CostSettings.
-        Load_OptimizationData()
+        If FormUsage = optctrlFormUsageOptimization Then
+            Load_OptimizationData()
+        Else
+            Load_CostData(FormUsage = optctrlFormUsageEnergyOnly)
+        End If
 
         ' Any change the call made to CostSettings is already in the fields. Restoring
         ' CostSettings here leaves the fields as the only carrier of those values until OK
