@@ -478,10 +478,10 @@ Partial Module Optimization
 #Region "DesignVariableValueDiscreteCheck"
     ''' <summary>
     ''' Checks whether a design variable value lies within 0.01% of a catalogue size and records the
-    ''' nearest catalogue sizes on either side of it. All five parameters are ByVal, so the
-    ''' assignments below change only local copies.
+    ''' nearest catalogue sizes on either side of it. The flag and both neighbouring sizes are
+    ''' returned to the caller through ByRef parameters.
     ''' </summary>
-    Private Sub DesignVariableValueDiscreteCheck(ByVal CheckDV As Long, ByVal DVValue As Double, ByVal IsDiscrete As Boolean, ByVal NextHigherDiscreteValue As Double, ByVal NextLowerDiscreteValue As Double)
+    Private Sub DesignVariableValueDiscreteCheck(ByVal CheckDV As Long, ByVal DVValue As Double, ByRef IsDiscrete As Boolean, ByRef NextHigherDiscreteValue As Double, ByRef NextLowerDiscreteValue As Double)
 
         If EXE_Mode Then On Error Resume Next
 
