@@ -69,9 +69,8 @@ Friend Class OptionsUnitItems
                 ' would no longer match; always call this right after FillAndSelectUnits.
                 If LST_UnitsUsed.AFTList(i).Name = PreferUnit Then
                     LST_UnitsUsed.AFTList(i).Name = LST_UnitsUsed.AFTList(i).Name & " (*)"
-                    ' The selection is cleared after starring, so no unit stays selected and the
-                    ' description goes blank.
-                    .SelectedIndex = -1
+                    ' The starred unit is selected after starring, so its description is shown.
+                    .SelectedIndex = i
                     Exit For
                 End If
             Next i
@@ -292,6 +291,7 @@ Friend Class OptionsUnitItems
                 Call UpdateUnitDescription(False)
             End If
         End With
+        custdialog.Dispose()
     End Sub
 
     Private Sub DeleteCustomUnit()
