@@ -183,10 +183,12 @@ Friend Class OptionsUnitSystem
             uSystem = UNITS.unitsystemEnum.unitsystemEnglish
             SIDefault = False
             ResetUnitSystem(uSystem, SIDefault)
+            LoadOptionsUnitSystem(False)
         ElseIf ParameterData.UnitSystem = UNITS.unitsystemEnum.unitsystemBoth And ParameterData.SIDefault Then
             uSystem = UNITS.unitsystemEnum.unitsystemEnglish
             SIDefault = False
             ResetUnitSystem(uSystem, SIDefault)
+            LoadOptionsUnitSystem(False)
         Else
             ParameterData.UnitSystem = UNITS.unitsystemEnum.unitsystemEnglish
             ParameterData.SIDefault = False
@@ -206,10 +208,12 @@ Friend Class OptionsUnitSystem
             uSystem = UNITS.unitsystemEnum.unitsystemSI
             SIDefault = True
             ResetUnitSystem(uSystem, SIDefault)
+            LoadOptionsUnitSystem(False)
         ElseIf ParameterData.UnitSystem = UNITS.unitsystemEnum.unitsystemBoth And Not ParameterData.SIDefault Then
             uSystem = UNITS.unitsystemEnum.unitsystemSI
             SIDefault = True
             ResetUnitSystem(uSystem, SIDefault)
+            LoadOptionsUnitSystem(False)
         Else
             ParameterData.UnitSystem = UNITS.unitsystemEnum.unitsystemSI
             ParameterData.SIDefault = True
