@@ -227,7 +227,8 @@ Friend Class OptionsWkspColors
             End If
             FillGridColors()
             Exit Sub
-        Catch
+        Catch ex As Exception
+            MsgBox("The following error occurred while selecting colors:" & vbNewLine & vbNewLine & Space(6) & ex.Message, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, AFTAppName)
         End Try
     End Sub
 
