@@ -648,6 +648,7 @@ EXIT_HANDLER:
         f = New GeneralJunctionOptimizationForm
         ' The dialog is modal, so the list is reloaded only once it has been closed.
         f.ShowDialog(Me)
+        f.Dispose()
 
         ' The checked names are saved before the list is reloaded, because the reload rebuilds the
         ' items after the dialog may have changed them.
