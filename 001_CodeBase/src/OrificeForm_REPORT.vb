@@ -125,7 +125,7 @@ Partial Friend Class OrificeForm
 							GRD_LossMultiplier.set_TextMatrix(row, 3, "")
 						End If
 					End If
-					If (.YValue(row, 1) > GetSpecialOutputFlags(0, True)) Then
+					If (.YValue(row, 3) > GetSpecialOutputFlags(0, True)) Then
 						GRD_LossMultiplier.set_TextMatrix(row, 4, ToSTR(.YValue(row, 3)))
 					Else
 						GRD_LossMultiplier.set_TextMatrix(row, 4, "")
