@@ -78,6 +78,7 @@ Friend Class OutputFileTimeForm
 		Dim J As Integer
 		
 		Call SetFonts(Me)
+		Me.KeyPreview = True
 		
 		Cancelled = False
 
