@@ -449,6 +449,7 @@ Partial Class OutputForm
 
                 Result = False
                 PipeParam = CInteger(Form.TXT_Name.Text, Result)
+                If PipeParam < LBound(PipeOutputParams) Or PipeParam > UBound(PipeOutputParams) Then Return
                 ' Sized to MaxPipeIndex so that PipeVals(PipeNum) is in range for any index that
                 ' passed the check above.
                 ReDim PipeVals(GlobalMod.MaxPipeIndex)
