@@ -167,8 +167,8 @@ Partial Friend Class OutputForm
 						' without units.
 						If JctOutputParams(MatchRNum).UsesUnits = False Then Exit Sub
 						
-						XCoord = e.X + .Left
-						YCoord = e.Y + .Top
+						XCoord = e.X
+						YCoord = e.Y
 						
 						With mQuickGraphUnits
 							mQuickGraph.Visible = False
@@ -495,8 +495,8 @@ Partial Friend Class OutputForm
 						' summary.
 						If UnitsOK = False And ResultsDiagAtZero = False And ShowDiagram = False Then Exit Sub
 						
-						XCoord = e.X + .Left
-						YCoord = e.Y + .Top
+						XCoord = e.X
+						YCoord = e.Y
 						
 						
 						mQuickGraphUnits.Show(sender, XCoord, YCoord)
@@ -625,8 +625,8 @@ Partial Friend Class OutputForm
 				
 				If SlurryOutputParams(MatchRNum).UsesUnits = False Then Exit Sub
 				
-				XCoord = eventArgs.X + GRD_PipeSlurry.Left
-				YCoord = eventArgs.Y + GRD_PipeSlurry.Top
+				XCoord = eventArgs.X
+				YCoord = eventArgs.Y
 				
 				With mQuickGraphUnits
 					' Every item except unit change is hidden, because that is the only action

@@ -98,8 +98,8 @@ Partial Friend Class OutputForm
 			If Not COMPDATA.SlurryTransOutputParams(LocalParamIndex).UsesUnits Then Exit Sub
 
 			'Determine row and column of the clicked cell
-			XPos = eventArgs.X + GRD_PipeSlurryTransient.Left
-			YPos = eventArgs.Y + GRD_PipeSlurryTransient.Top
+			XPos = eventArgs.X
+			YPos = eventArgs.Y
 
 			'Display the popup menu
 			With Me.mQuickGraphUnits
@@ -446,8 +446,8 @@ Partial Friend Class OutputForm
 				If COMPDATA.JctTransOutputParams(LocalParamIndex).TextOnlyOutput Then Exit Sub
 
 				'Determine row and column of the clicked cell
-				XPos = eventArgs.X + GRD_JunctionTransient.Left
-				YPos = eventArgs.Y + GRD_JunctionTransient.Top
+				XPos = eventArgs.X
+				YPos = eventArgs.Y
 
 				'Display the popup menu
 				With Me.mQuickGraphUnits

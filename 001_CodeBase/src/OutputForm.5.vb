@@ -148,8 +148,8 @@ Partial Class OutputForm
                     Exit Sub 'no units for a text only output
                 End If
 
-                Dim LocX As Integer = eventArgs.X + GRD_PipeHeatTransfer.Left
-                Dim LocY As Integer = eventArgs.Y + GRD_PipeHeatTransfer.Top
+                Dim LocX As Integer = eventArgs.X
+                Dim LocY As Integer = eventArgs.Y
                 With mQuickGraphUnits
                     ' The menu is shared, so every item's visibility is set on each show. For this
                     ' grid only the pipe heat exchanger diagram item is offered.
@@ -257,8 +257,8 @@ Partial Class OutputForm
                 If PipeInternalParams(pPosition).TextOnlyOutput Then
                     Exit Sub 'no graphing for a text only output
                 End If
-                Dim LocX As Integer = eventArgs.X + GRD_PipeInternal.Left
-                Dim LocY As Integer = eventArgs.Y + GRD_PipeInternal.Top
+                Dim LocX As Integer = eventArgs.X
+                Dim LocY As Integer = eventArgs.Y
                 With mQuickGraphUnits
 
                     ' Column 1 offers no quick graph item. All other columns do.
@@ -590,8 +590,8 @@ Partial Class OutputForm
                         Exit Sub 'no units for a text only output
                     End If
 
-                    Dim LocX As Integer = eventArgs.X + GRD_PipeOutput.Left
-                    Dim LocY As Integer = eventArgs.Y + GRD_PipeOutput.Top
+                    Dim LocX As Integer = eventArgs.X
+                    Dim LocY As Integer = eventArgs.Y
                     With mQuickGraphUnits
                         mQuickGraph.Visible = False
                         mPipeHxResultsDiagram.Visible = False

@@ -123,8 +123,8 @@ Partial Friend Class OutputForm
                         ' them.
                         If .TextOnlyOutput = True Then Exit Sub
 
-                        XLoc = eventArgs.X + GRD_TransientPipeOutput.Left
-                        YLoc = eventArgs.Y + GRD_TransientPipeOutput.Top
+                        XLoc = eventArgs.X
+                        YLoc = eventArgs.Y
                         With mQuickGraphUnits
                             ' This menu is shared with other result grids, so only the quick graph
                             ' entry is made visible here.
@@ -526,9 +526,11 @@ Partial Friend Class OutputForm
                     .AFTListAdd(ToSTR(TempList(Count)), TempOrder(Count))
                 Next Count
                 .BindEnd()
+                .Visible = True
                 .SelectedIndex = 0
             Else
                 ' With no pipes shown in output, the combo is hidden and nothing is selected.
+                .BindEnd()
                 .Visible = False
             End If
         End With

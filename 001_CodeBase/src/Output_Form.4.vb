@@ -380,9 +380,11 @@ Partial Friend Class Output_Form
                     .AFTListAdd(ToSTR(PipeNumbers(iCount2)), PipeIndices(iCount2))
                 Next iCount2
                 .BindEnd()
+                .Visible = True
                 .SelectedIndex = 0
             Else
                 ' With no pipes to show, the combo is hidden instead of left empty.
+                .BindEnd()
                 .Visible = False
             End If
         End With
