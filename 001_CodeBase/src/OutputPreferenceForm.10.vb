@@ -348,6 +348,7 @@ Partial Friend Class OutputPreferenceForm
         Dim ValueIndex As Integer
         With LST_OutputTypeParameters
             LVW_OutParamDescription.Items.Clear()
+            If LST_OutputTypeParameters.SelectedItem Is Nothing Then Exit Sub
             ValueIndex = LST_OutputTypeParameters.SelectedItem.Value
             ShowOutputParamDiscription(ValueIndex)
         End With
