@@ -201,7 +201,7 @@ Partial Friend Class OutputPreferenceForm
         LoadFlag = True
         TBS_OutputType_Click(Me.TBS_OutputType, New System.EventArgs())     'reload grid with parameters
         LoadFlag = False
-        System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+        Me.Cursor = Cursors.Default
         With BTN_OK
             ' Focus goes back to OK only when it can take focus, so a hidden or disabled button is
             ' skipped.
