@@ -165,11 +165,11 @@ Partial Friend Class OutputPreferenceForm
 
             Ans = .OptChosen
             Select Case Ans
-                ' True limits the change to the current output type. Any other result applies it
-                ' to all output types.
-                Case 1
+                ' OptChosen is the option's Tag: 0 (the first) limits the change to the current
+                ' output type, 1 applies it to all output types, and Cancel (-1) changes nothing.
+                Case 0
                     SetAllUnitsForFamily(FamilyType, NewSelectedUnit, True)
-                Case Else
+                Case 1
                     SetAllUnitsForFamily(FamilyType, NewSelectedUnit, False)
             End Select
         End With
@@ -189,7 +189,7 @@ Partial Friend Class OutputPreferenceForm
         Dim d As New Dictionary(Of Integer, Color)
         ' An empty dictionary makes every row, not counting the header, get a fresh automatic
         ' color, starting with white in row 1.
-        DetermineAutoColors(d, Me.GRD_ScenarioColors.Rows - 1)
+        If Me.GRD_ScenarioColors.Rows > 1 Then DetermineAutoColors(d, Me.GRD_ScenarioColors.Rows - 1)
     End Sub
 
     Private Sub BTN_ClearColors_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BTN_ClearColors.Click
@@ -208,9 +208,8 @@ Partial Friend Class OutputPreferenceForm
             For i = 1 To .Rows - 1
                 .Row = i
                 .CellBackColor = Color.White
-                ' This stores an OLE color integer in the data, where other handlers store a
-                ' Color.
-                .Cell(Classic.CellPropertySettings.flexcpData, .Row, .Col, .Row, .Col) = ColorTranslator.ToOle(Color.White)
+                ' This stores a Color in the data, as the other handlers do.
+                .Cell(Classic.CellPropertySettings.flexcpData, .Row, .Col, .Row, .Col) = Color.White
                 .HighLight = 0
             Next
         End With
@@ -387,6 +386,7 @@ Partial Friend Class OutputPreferenceForm
             RandomNumberService.GetBytes(byteSecure)
             NewLum = byteSecure(0)
         Loop Until NewLum > 190 And NewLum < 200 And Math.Abs(CurrentColor.Luminosity - NewLum) >= CType(LuminosityOffset, Double)
+        RandomNumberService.Dispose()
 
         NewColor = New AFTHSLColor(NewHue, NewSat, NewLum)
 
