@@ -290,19 +290,25 @@ ExitLine:
 			For k = 0 To .LST_ShowJcts.AFTList.Count - 1
 				ObjType = .LST_ShowJcts.AFTList.Item(k).value
 				Index = LST_ShowJcts.AFTListGetIndex(ObjType)
-				If LST_ShowJcts.GetItemChecked(k) Then 
-					.LST_ShowJcts.SetItemChecked(Index, True)
+				If Index >= 0 AndAlso LST_ShowJcts.GetItemChecked(Index) Then 
+					.LST_ShowJcts.SetItemChecked(k, True)
 				Else
-					.LST_ShowJcts.SetItemChecked(Index, False)
+					.LST_ShowJcts.SetItemChecked(k, False)
 				End If
 			Next k
 			Cursor.Current = System.Windows.Forms.Cursors.Default
 			Frm.ShowDialog()
-			If FormWasCancelled(Frm) Then Exit Sub
+			If FormWasCancelled(Frm) Then
+				Frm.Dispose()
+				Exit Sub
+			End If
 			
 			' The list is hidden while many checks change and shown again at the end.
 			' SelectedIndex is cleared so that no item stays highlighted.
 			LST_ShowJcts.Visible = False
+			' With Selected shown, the list holds only the chosen items: it is filled again so that
+			' every item of the selection form has its place, and cut back to the chosen ones after.
+			If OPT_DisplayJcts_Selected.Checked Then JUNCTION.LoadJctsIntoList(LST_ShowJcts, 0, False, 0, False, False, True, True)
 			For k = 0 To .LST_ShowJcts.AFTList.Count - 1
 				ObjType = .LST_ShowJcts.AFTList.Item(k).value
 				Index = LST_ShowJcts.AFTListGetIndex(ObjType)
@@ -312,8 +318,10 @@ ExitLine:
 					LST_ShowJcts.SetItemChecked(Index, False)
 				End If
 			Next k
+			If OPT_DisplayJcts_Selected.Checked Then CommonControls.RemoveListBoxUnselectedItems(LST_ShowJcts)
 			LST_ShowJcts.SelectedIndex = -1
 			LST_ShowJcts.Visible = True
+			Frm.Dispose()
 			
 		End With
 	End Sub
@@ -334,19 +342,25 @@ ExitLine:
 			For k = 0 To .LST_ShowPipes.AFTList.Count - 1
 				ObjType = .LST_ShowPipes.AFTList.Item(k).value
 				Index = LST_ShowPipes.AFTListGetIndex(ObjType)
-				If LST_ShowPipes.GetItemChecked(k) Then 
-					.LST_ShowPipes.SetItemChecked(Index, True)
+				If Index >= 0 AndAlso LST_ShowPipes.GetItemChecked(Index) Then 
+					.LST_ShowPipes.SetItemChecked(k, True)
 				Else
-					.LST_ShowPipes.SetItemChecked(Index, False)
+					.LST_ShowPipes.SetItemChecked(k, False)
 				End If
 			Next k
 			Cursor.Current = System.Windows.Forms.Cursors.Default
 			Frm.ShowDialog()
-			If FormWasCancelled(Frm) Then Exit Sub
+			If FormWasCancelled(Frm) Then
+				Frm.Dispose()
+				Exit Sub
+			End If
 			
 			' The list is hidden while many checks change and shown again at the end.
 			' SelectedIndex is cleared so that no item stays highlighted.
 			LST_ShowPipes.Visible = False
+			' With Selected shown, the list holds only the chosen items: it is filled again so that
+			' every item of the selection form has its place, and cut back to the chosen ones after.
+			If OPT_DisplayPipes_Selected.Checked Then PIPEMod.LoadPipesIntoList(LST_ShowPipes, False, False, False)
 			For k = 0 To .LST_ShowPipes.AFTList.Count - 1
 				ObjType = .LST_ShowPipes.AFTList.Item(k).value
 				Index = LST_ShowPipes.AFTListGetIndex(ObjType)
@@ -356,8 +370,10 @@ ExitLine:
 					LST_ShowPipes.SetItemChecked(Index, False)
 				End If
 			Next k
+			If OPT_DisplayPipes_Selected.Checked Then CommonControls.RemoveListBoxUnselectedItems(LST_ShowPipes)
 			LST_ShowPipes.SelectedIndex = -1
 			LST_ShowPipes.Visible = True
+			Frm.Dispose()
 			
 		End With
 	End Sub
