@@ -413,9 +413,10 @@ Partial Friend Class Output_Form
             aftGrd = CType(sender.tag, RENVEVIAGrid)
             aftCell = aftGrd.Cell(CellPropertySettings.flexcpData, aftGrd.Row, aftGrd.Col)
             NoteForm.LoadNote(aftCell.NoteId)
-            ' Clipboard.SetText throws on a null or empty string, so a note with empty text raises
-            ' an exception here.
-            Clipboard.SetText(OutputNotesMgr.NoteSelect(aftCell.NoteId).NoteText)
+            ' Clipboard.SetText throws on a null or empty string, so it is called only when the
+            ' note has text.
+            Dim noteText As String = OutputNotesMgr.NoteSelect(aftCell.NoteId).NoteText
+            If Not String.IsNullOrEmpty(noteText) Then Clipboard.SetText(noteText)
         End If
     End Sub
 
