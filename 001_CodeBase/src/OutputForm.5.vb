@@ -38,6 +38,7 @@ Partial Class OutputForm
         If aGrid.MouseDownRow > 0 And aGrid.MouseDownCol > 0 Then
             'pipe row and column were clicked
             pPipe = aGrid.RowData(aGrid.MouseDownRow)
+            If pPipe <= 0 Then Exit Sub
 
             'populate graph diagram
             Dim FORMResultsDiagram As New ResultsDiagramForm
@@ -526,7 +527,7 @@ Partial Class OutputForm
             Dim pRow As Integer = aGrid.MouseDownRow
             Dim pCol As Integer = aGrid.MouseDownCol
             'get parameter from column number
-            If (pCol = 0) Then
+            If (pCol = 0) Or pRow < 0 Then
                 Exit Sub
             End If
             Dim pPosition As Integer = GetOutputParameterIndex(COMPDATA.objtypesEnum.objtypePipe, pCol)

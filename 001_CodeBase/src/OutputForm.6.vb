@@ -51,7 +51,7 @@ Partial Friend Class OutputForm
                     ' parameter return -1, and their units cannot be changed.
                     Dim ColIndex As Integer = GetOutputParameterIndex(objtypesEnum.objtypePipeTransient, c)
 
-                    If ColIndex = -1 Then Exit Sub
+                    If ColIndex = -1 Or r < 0 Then Exit Sub
 
                     'changing units
                     Dim UnitChange As New UnitChangeForm

@@ -18,6 +18,7 @@ Partial Friend Class Output_Form
       If .MouseDownRow > 0 And .MouseDownCol > 0 Then
         ' RowData of each data row holds the pipe index.
         Dim pipeNum As Integer = .get_RowData(.MouseDownRow)
+        If pipeNum <= 0 Then Exit Sub
         Dim ResultsDiagFORM As New ResultsDiagram_Form
         ResultsDiagFORM.SetupPipeHeatTransfer(pipeNum)
         ResultsDiagFORM.ShowDialog(FORMOutput)
@@ -251,6 +252,7 @@ Partial Friend Class Output_Form
           End With
           ' The typed number is used directly as the PipeOutputParameters value.
           Dim CurOutputParam As PipeOutputParameters = CommonNumbers.CInteger(TextboxData_s, False)
+          If CurOutputParam < LBound(PipeOutputParams) Or CurOutputParam > UBound(PipeOutputParams) Then Exit Sub
           ' Dimensioning with MaxPipeIndex gives indices 0 to MaxPipeIndex, so CurPipeNum, already
           ' checked against that bound, is a valid index.
           Dim PipeOutputList(MaxPipeIndex) As Double
@@ -296,11 +298,12 @@ Partial Friend Class Output_Form
         End If
       Else
         ' This branch receives every combination not handled above, including header clicks on
-        ' data columns and negative row or column values. Only column 0 is filtered here.
+        ' data columns and negative row or column values. Only column 0 and negative rows are
+        ' filtered here.
         Dim CurRow As Integer = .MouseDownRow
         Dim CurCol As Integer = .MouseDownCol
         Dim ChangeColumn As Integer = CurCol
-        If ChangeColumn = 0 Then Exit Sub
+        If ChangeColumn = 0 Or CurRow < 0 Then Exit Sub
         Dim ObjType As objtypesEnum = objtypesEnum.objtypePipe
         Dim ObjIndex As Integer = GetOutputParameterIndex(ObjType, ChangeColumn)
         If ObjIndex = -1 Then Exit Sub
@@ -388,6 +391,7 @@ Partial Friend Class Output_Form
       Else
         ' The column goes to the parameter lookup unshifted, as in the pipe output grid.
         Dim CurRow As Integer = .MouseDownRow
+        If CurRow < 0 Then Exit Sub
         Dim CurCol As Integer = .MouseDownCol
         Dim ObjType As objtypesEnum = objtypesEnum.objtypePipeTransient
         Dim ObjIndex As Integer = GetOutputParameterIndex(ObjType, CurCol)
