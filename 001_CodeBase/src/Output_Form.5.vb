@@ -57,7 +57,7 @@ Partial Friend Class Output_Form
                         For i As Integer = 1 To .DisplayOrderPipeTrans.Length - 1
                             Dim PipeTransDisplayStruct As OutputDisplayStruct = .DisplayOrderPipeTrans(i)
                             If .DisplayOrderPipeTrans(i).TransMaxMinGridCol <> 0 Then 'this par uses a max min column
-                                Dim nextMaxMinCol As Integer = Integer.MinValue
+                                Dim nextMaxMinCol As Integer = 0
                                 ' Scans later entries for the next positive TransMaxMinGridCol.
                                 ' Zeros are stepped over, because the exit test runs before the
                                 ' next value is read. When the scan runs off the end,
