@@ -105,6 +105,7 @@ Partial Friend Class Output_Form
                         SolveMod.ViewResults(False, False, True, -1)
                         ArrangeFormOutput()
                     End If
+                    myDAForm.Dispose()
 
                 Case GridTagPipeTransient
                     itemID = GetOutputParameterIndex(objtypesEnum.objtypePipeTransient, outputcolumn)
@@ -128,6 +129,7 @@ Partial Friend Class Output_Form
                         SolveMod.ViewResults(False, False, True, -1)
                         ArrangeFormOutput()
                     End If
+                    myDAForm.Dispose()
 
                 Case GridTagJctTransient
                     itemID = GetOutputParameterIndex(objtypesEnum.objtypeJctTransient, outputcolumn)
@@ -151,6 +153,7 @@ Partial Friend Class Output_Form
                         SolveMod.ViewResults(False, False, True, -1)
                         ArrangeFormOutput()
                     End If
+                    myDaForm.Dispose()
 
                 Case GridTagPipeHeatTransfer
                     Exit Sub
@@ -198,6 +201,7 @@ Partial Friend Class Output_Form
                         SolveMod.ViewResults(False, False, True, -1)
                         ArrangeFormOutput()
                     End If
+                    myDAForm.Dispose()
                 ' A tag that matches no named table is first compared against the entries k = 1 to
                 ' 29. The first match creates the alert and leaves the loop.
                 Case Else
@@ -222,6 +226,7 @@ Partial Friend Class Output_Form
                                 SolveMod.ViewResults(False, False, True, -1)
                                 ArrangeFormOutput()
                             End If
+                            myDAForm.Dispose()
                             Exit For
                         End If
                     Next
@@ -309,6 +314,7 @@ Partial Friend Class Output_Form
                                 SolveMod.ViewResults(False, False, True, -1)
                                 ArrangeFormOutput()
                             End If
+                            myDAForm.Dispose()
                             Exit For
                         End If
                     Next
@@ -379,7 +385,9 @@ Partial Friend Class Output_Form
                 ' Slurry, pipe and pipe heat transfer columns need units to be graphed. Junction,
                 ' internal and transient pipe columns are refused when they are text-only.
                 If SlurryOutputParams(OutputParamIndex).UsesUnits = False Then Exit Sub
-            Case objtypesEnum.objtypeJct, objtypesEnum.objtypeJctTransient
+            Case objtypesEnum.objtypeJct
+                If JctOutputParams(OutputParamIndex).TextOnlyOutput Then Exit Sub
+            Case objtypesEnum.objtypeJctTransient
                 If JctTransOutputParams(OutputParamIndex).TextOnlyOutput Then Exit Sub
             Case objtypesEnum.objtypePipe
                 If PipeOutputParams(OutputParamIndex).UsesUnits = False Then Exit Sub
