@@ -20,9 +20,9 @@ Partial Friend Class Output_Form
 
         If Not TypeOf sender Is RENVEVIAGrid Then Exit Function
         Dim Grid = DirectCast(sender, RENVEVIAGrid)
-        ' Grid-relative mouse position offset by the grid's own Left and Top. For example, e.X =
-        ' 10 with Grid.Left = 5 gives pt.X = 15.
-        Dim pt As New Point(e.X + Grid.Left, e.Y + Grid.Top)
+        ' Grid-relative mouse position, used as is because the menu is shown relative to the
+        ' grid. For example, e.X = 10 gives pt.X = 10.
+        Dim pt As New Point(e.X, e.Y)
         Grid.Focus()
         ' MouseDownRow and MouseDownCol keep the cell under the pointer at press time. The menu
         ' logic below reads these rather than MouseRow and MouseCol.
@@ -549,8 +549,8 @@ Partial Friend Class Output_Form
             ComponentNumber = GridPipeNumber(Pipe, e.Y)
             ' A component number of 0 means no pipe is under the pointer, so nothing is shown.
             If ComponentNumber = 0 Then Exit Sub
-            ' The graph is placed at the mouse position offset by the grid's Left and Top.
-            If SetupQuickGraph(Pipe, ComponentData.objtypesEnum.objtypePipe, ComponentNumber) Then ShowQuickGraph(Pipe, ComponentData.objtypesEnum.objtypePipe, e.X + Pipe.Left, e.Y + Pipe.Top)
+            ' The graph is placed at the mouse position, relative to the grid.
+            If SetupQuickGraph(Pipe, ComponentData.objtypesEnum.objtypePipe, ComponentNumber) Then ShowQuickGraph(Pipe, ComponentData.objtypesEnum.objtypePipe, e.X, e.Y)
         End If
 
     End Sub
@@ -570,7 +570,7 @@ Partial Friend Class Output_Form
             QuickGrid = Pipe
             ComponentNumber = GridPipeNumber(Pipe, e.Y)
             If ComponentNumber = 0 Then Exit Sub
-            If SetupQuickGraph(Pipe, ComponentData.objtypesEnum.objtypePipe, ComponentNumber) Then ShowQuickGraph(Pipe, ComponentData.objtypesEnum.objtypePipe, e.X + Pipe.Left, e.Y + Pipe.Top)
+            If SetupQuickGraph(Pipe, ComponentData.objtypesEnum.objtypePipe, ComponentNumber) Then ShowQuickGraph(Pipe, ComponentData.objtypesEnum.objtypePipe, e.X, e.Y)
         End If
 
     End Sub
@@ -631,8 +631,8 @@ Partial Friend Class Output_Form
                     ' Text-only columns cannot be graphed, so no menu is shown.
                     If ComponentData.PipeInternalParams(ColOutputParamIndex).TextOnlyOutput Then Exit Sub
 
-                    x = e.X + GRD_PipeInternal.Left
-                    y = e.Y + GRD_PipeInternal.Top
+                    x = e.X
+                    y = e.Y
 
                     With mQuickGraphUnits
                         ' Column 1 offers no quick graph. Every other column does.
