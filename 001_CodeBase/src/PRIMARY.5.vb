@@ -367,8 +367,7 @@ Partial Module PRIMARY
                     Case 1 ' workspace
                         If (MaxPipeIndex + MaxJctIndex + AnnotationMgr.NumAnnotations) > 0 Then
                             ReturnVal = -1
-                        End If
-                        If FORMWorkspace.DiagramWS.Selection.Count > 0 Then
+                        ElseIf FORMWorkspace.DiagramWS.Selection.Count > 0 Then
                             ReturnVal = -1
                         Else
                             ReturnVal = 0
