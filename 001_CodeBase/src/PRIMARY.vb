@@ -29,30 +29,27 @@ Partial Module PRIMARY
 
 	Public Sub EnableMenuToolbarItemsForRenumber(ByRef EnableAction As Boolean)
 
-		' Only False turns the items back on; True leaves them as they are, so this sub never
-		' disables anything.
-		If Not EnableAction Then
-			FORMMenus.tb_File.Enabled = True
-			FORMMenus.tb_File_save.Enabled = True
-			FORMMenus.tb_File_saveas.Enabled = True
-			FORMMenus.tb_File_exit.Enabled = True
-			FORMMenus.tb_View_Zoom.Enabled = True
-			FORMMenus.tb_View_Zoom25.Enabled = True
-			FORMMenus.tb_View_Zoom50.Enabled = True
-			FORMMenus.tb_View_Zoom75.Enabled = True
-			FORMMenus.tb_View_ZoomCustom.Enabled = True
-			FORMMenus.tb_View_ZoomIn.Enabled = True
-			FORMMenus.tb_View_ZoomOut.Enabled = True
-			FORMMenus.tb_View_ZoomNormal.Enabled = True
-			FORMMenus.tb_View_Find.Enabled = True
-			FORMMenus.tb_View_Last.Enabled = True
-			FORMMenus.tb_View_Bookmark.Enabled = True
-			FORMMenus.TB_VIEW_BOOKMARK_DELETE.Enabled = True
-			FORMMenus.TB_VIEW_BOOKMARK_DELETEALL.Enabled = True
-			FORMMenus.TB_VIEW_BOOKMARK_NEXT.Enabled = True
-			FORMMenus.TB_VIEW_BOOKMARK_PREVIOUS.Enabled = True
-			FORMMenus.TB_VIEW_BOOKMARK_SET.Enabled = True
-		End If
+		' Each item takes the requested state: True enables, False disables.
+		FORMMenus.tb_File.Enabled = EnableAction
+		FORMMenus.tb_File_save.Enabled = EnableAction
+		FORMMenus.tb_File_saveas.Enabled = EnableAction
+		FORMMenus.tb_File_exit.Enabled = EnableAction
+		FORMMenus.tb_View_Zoom.Enabled = EnableAction
+		FORMMenus.tb_View_Zoom25.Enabled = EnableAction
+		FORMMenus.tb_View_Zoom50.Enabled = EnableAction
+		FORMMenus.tb_View_Zoom75.Enabled = EnableAction
+		FORMMenus.tb_View_ZoomCustom.Enabled = EnableAction
+		FORMMenus.tb_View_ZoomIn.Enabled = EnableAction
+		FORMMenus.tb_View_ZoomOut.Enabled = EnableAction
+		FORMMenus.tb_View_ZoomNormal.Enabled = EnableAction
+		FORMMenus.tb_View_Find.Enabled = EnableAction
+		FORMMenus.tb_View_Last.Enabled = EnableAction
+		FORMMenus.tb_View_Bookmark.Enabled = EnableAction
+		FORMMenus.TB_VIEW_BOOKMARK_DELETE.Enabled = EnableAction
+		FORMMenus.TB_VIEW_BOOKMARK_DELETEALL.Enabled = EnableAction
+		FORMMenus.TB_VIEW_BOOKMARK_NEXT.Enabled = EnableAction
+		FORMMenus.TB_VIEW_BOOKMARK_PREVIOUS.Enabled = EnableAction
+		FORMMenus.TB_VIEW_BOOKMARK_SET.Enabled = EnableAction
 
 	End Sub
 
