@@ -20,8 +20,8 @@ Public Class ParametricStudy_Form
         Me.CMB_VarType.SelectedItem = AFTAPI.ObjectType.Junction
         Me.CMB_ResType.SelectedItem = AFTAPI.ObjectType.Pipe
 
-        Me.CMB_VarTag.SelectedIndex = 0
-        Me.CMB_ResTag.SelectedIndex = 0
+        If Me.CMB_VarTag.Items.Count > 0 Then Me.CMB_VarTag.SelectedIndex = 0
+        If Me.CMB_ResTag.Items.Count > 0 Then Me.CMB_ResTag.SelectedIndex = 0
         Me.CMB_VarParam.SelectedIndex = 0
         Me.CMB_ResParam.SelectedIndex = 0
 
@@ -45,8 +45,8 @@ Public Class ParametricStudy_Form
             Case Else
                 Throw New NotImplementedException()
         End Select
-        ' With no objects of the chosen type the list is empty and this throws.
-        Me.CMB_VarTag.SelectedIndex = 0
+        ' With no objects of the chosen type the list is empty and nothing is selected.
+        If Me.CMB_VarTag.Items.Count > 0 Then Me.CMB_VarTag.SelectedIndex = 0
     End Sub
 
     Private Sub CMB_ResType_SelectedIndexChanged(sender As Object, e As EventArgs) Handles CMB_ResType.SelectedIndexChanged
@@ -63,7 +63,7 @@ Public Class ParametricStudy_Form
             Case Else
                 Throw New NotImplementedException()
         End Select
-        Me.CMB_ResTag.SelectedIndex = 0
+        If Me.CMB_ResTag.Items.Count > 0 Then Me.CMB_ResTag.SelectedIndex = 0
     End Sub
 
     Private Shared Sub PopulateComboBoxWithEnum(ComboBox As ComboBox, EnumType As Type)
@@ -108,7 +108,7 @@ Public Class ParametricStudy_Form
 
             ' NumSteps runs include both ends, so there are NumSteps - 1 gaps. Min 0, Max 10, 5
             ' runs gives 2.5 and the values 0, 2.5, 5, 7.5, 10.
-            Dim Increment As Single = CSng((MaxVal - MinVal) / (NumSteps - 1))
+            Dim Increment As Single = If(NumSteps > 1, CSng((MaxVal - MinVal) / (NumSteps - 1)), 0)
 
             Dim AFTAPI_Obj As New AFTAPI.AFTAPIService
 
@@ -174,7 +174,7 @@ Public Class ParametricStudy_Form
 
         ' Any failed step stops the loop, and the points gathered so far are dropped rather than
         ' plotted.
-        If Not (ErrorOccured OrElse SetError OrElse GetError OrElse RunError) Then
+        If Not (ErrorOccured OrElse SetError OrElse GetError OrElse RunError) AndAlso Evals.Count > 0 Then
 
             Dim rc As New ResultChart(Evals, SetParam.ToString + " (" + SetUnit + ")", GetParam.ToString + " (" + GetUnit + ")")
             rc.Show()
