@@ -208,8 +208,8 @@ Partial Friend Class PipeForm
 			ElseIf ColOnFocus = 0 And RowOnFocus = 0 Then 
 				' Focus is captured only while both trackers are zero. AfterEdit and a blocked
 				' last-row edit reset them to zero.
-				ColOnFocus = eventArgs.Row
-				RowOnFocus = eventArgs.Col
+				ColOnFocus = eventArgs.Col
+				RowOnFocus = eventArgs.Row
 			End If
 		End With
 		
