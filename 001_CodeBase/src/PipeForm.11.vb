@@ -424,6 +424,7 @@ Partial Friend Class PipeForm
             For ColCounter = 1 To .Cols - 1
                 ColumnSize = ColumnSize + .ColWidth(ColCounter)
             Next ColCounter
+            .Width = ColumnSize
             If .Width > oldWidth Then .Width = oldWidth
 
             'SIZE THE HEIGHT OF THE GRID
