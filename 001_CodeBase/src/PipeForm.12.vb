@@ -57,8 +57,8 @@ Partial Friend Class PipeForm
                         ' Only range entries whose size text equals the selected size contribute a
                         ' type.
                         If CMB_Size.Text = .DiscreteSizeList(K).MSize Then
-                            For typ_number = 0 To CMB_Size.AFTList.Count - 1
-                                If CMB_Type.Text = .DiscreteSizeList(K).MType Then
+                            For typ_number = 0 To CMB_Type.AFTList.Count - 1
+                                If CMB_Type.AFTList(typ_number).Name = .DiscreteSizeList(K).MType Then
                                     version = True
                                     Exit For
                                 End If
