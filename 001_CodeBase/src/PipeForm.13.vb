@@ -106,6 +106,7 @@ TXT_PipeNumber_Reset:
             response = MsgBox(Msg, MsgBoxStyle.Question Or MsgBoxStyle.YesNo, AFTAppName)
             If response = MsgBoxResult.No Then  'means No
                 KeyCode = 0
+                eventArgs.SuppressKeyPress = True
                 ' Declining the discard puts back the stored total, so the typed key does not
                 ' stand as an edit.
                 TXT_TotalLosses.Text = ToSTR(FormPipeObj.Losses)
