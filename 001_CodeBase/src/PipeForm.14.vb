@@ -161,7 +161,7 @@ Partial Friend Class PipeForm
                             If .InsulationDescription(index) = .InsulationDataSetDefault Then
                                 ' insulationIndex is the zero-based list position of the database
                                 ' default. It stays -1 if no description matches.
-                                insulationIndex = index - 1 'zero based list
+                                insulationIndex = Array.IndexOf(Choices, .InsulationDescription(index) & .InsulationDatabaseNameAppend(index)) - 1 'zero based list
                                 Exit For
                             End If
                         Next
@@ -215,7 +215,7 @@ Partial Friend Class PipeForm
             If insulationIndex <> -1 Then
                 .SelectedItem = .AFTList(insulationIndex)
             Else
-                If (OldCustomChoice <> -1) And (KSourceIndex(Me.CMB_InsulationDataSource.Text) <> 0) Then
+                If (OldCustomChoice <> -1) And (KSourceIndex(Me.CMB_InsulationDataSource.Text) <> 0) And (OldCustomChoice < .AFTList.Count) Then
                     .SelectedItem = .AFTList(OldCustomChoice)
                 Else
                     .SelectedItem = .AFTList(0)
@@ -551,7 +551,9 @@ Partial Friend Class PipeForm
                             archFinish = UNITS.Convert_To_Feet(Me.CMB_NonCylinder2Units.Text) * CommonNumbers.CSingle(Me.TXT_NonCylinder2.Text)
                             ' The first coil input is converted as an area and the second as a
                             ' length, giving 4A/P; for example 0.01 ft² over 0.4 ft gives 0.1 ft.
-                            Dh_Inner = UNITS.Convert_From_Feet(Me.CMB_InnerDiameterUnits.Text) * (4 * archStart / archFinish)
+                            If archFinish > 0 Then
+                                Dh_Inner = UNITS.Convert_From_Feet(Me.CMB_InnerDiameterUnits.Text) * (4 * archStart / archFinish)
+                            End If
                         Case 4 'duct
                             CheckParameterMagnitude(Me.TXT_NonCylinder1, "Duct Width", 0, magnitudeValueTypeEnum.magnitudeGreaterThan, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, inputError)
                             If inputError Then Exit Sub
