@@ -629,7 +629,7 @@ Partial Friend Class PipeForm
 				
 				' Both diameters are compared in feet, and equal values are rejected too. For
 				' example, a 2 in tube (0.167 ft) inside a 0.15 ft coil is refused.
-				If Convert_To_Feet(CMB_InnerDiameterUnits.Text) * CSng(TXT_InnerDiameter.Text) >= Convert_To_Feet(CMB_NonCylinder1Units.Text) * CSng(TXT_NonCylinder1.Text) Then
+				If Convert_To_Feet(CStr(CMB_InnerDiameterUnits.Tag)) * CSng(TXT_InnerDiameter.Text) >= Convert_To_Feet(CMB_NonCylinder1Units.Text) * CSng(TXT_NonCylinder1.Text) Then
 					
 					Dim ErrMsg As String
 					
