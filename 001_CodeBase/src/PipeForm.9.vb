@@ -237,7 +237,7 @@ Partial Friend Class PipeForm
         Call CheckParameterMagnitude(TXT_DesignFactorPipe, "Design Factor", 0.0#, 1, 0.0#, 2, FailFlag, False)
         Call CheckParameterMagnitude(TXT_DesignFactorPipeLosses, "Design Factor", 0.0#, 1, 0.0#, 2, FailFlag, False)
         Call CheckParameterMagnitude(TXT_DesignFactorHeatTransfer, "Design Factor", 0.0#, 1, 0.0#, 2, FailFlag, False)
-        Call CheckParameterMagnitude(TXT_HTAreaRatio, "Heat Transfer Area Ratio", 0.0#, 0, 0.0#, 2, CloseFormFlag, False)
+        Call CheckParameterMagnitude(TXT_HTAreaRatio, "Heat Transfer Area Ratio", 0.0#, 0, 0.0#, 2, FailFlag, False)
 
         If GetOption(FRM_Wavespeed, -1) = 0 Then
             Call CheckParameterMagnitude(TXT_WallThickness, "Wall Thickness", 0.0#, 1, 0.0#, 2, FailFlag, False)
