@@ -2,9 +2,9 @@ Friend Class PipeSplit_Form
     Dim pipeLengthTotal As Single
     Dim lengthUnits As String
     ''' <summary>
-    ''' -1 unless Cancel or Escape sets 1. A valid OK leaves it at -1.
+    ''' 1 unless a valid OK sets -1, so Cancel, Escape or closing the window leaves it at 1.
     ''' </summary>
-    Friend cancelFlag As Integer = -1
+    Friend cancelFlag As Integer = 1
 
     Private Sub BTN_Cancel_Click(sender As Object, e As EventArgs) Handles BTN_Cancel.Click
         cancelFlag = 1
@@ -27,6 +27,7 @@ Friend Class PipeSplit_Form
             Exit Sub
         End If
 
+        cancelFlag = -1
         Me.Close()
     End Sub
 
