@@ -83,6 +83,7 @@ Partial Friend Class PressureJctForm
 			Else
 				CHK_BalanceConcentration.CheckState = System.Windows.Forms.CheckState.Unchecked
 			End If
+			TXT_CdA.Text = ""
 			If UnitsExist(.RestrictedAreaUnits) = True Then
 				Value = Change_ComboBox_ListIndex(CMB_CdAUnits, .RestrictedAreaUnits, False, False, False)
 				If Value = True Then TXT_CdA.Text = ToSTR(.RestrictedArea)
