@@ -43,11 +43,11 @@ Partial Module PRIMARY
         If TypeOf tsi.Owner Is ContextMenuStrip Then
             With CType(tsi.Owner, ContextMenuStrip)
                 For i = 0 To .Items.Count - 1
-                    ' Items that are not ToolStripButton, such as separators and menu items, fail
-                    ' the cast and are skipped, but still count toward the returned index.
+                    ' Items that are not ToolStripMenuItem, such as separators, fail the cast and
+                    ' are skipped, but still count toward the returned index.
                     Try
-                        If CType(.Items(i), ToolStripButton).Checked Then
-                            ' Only the first checked button is reported.
+                        If CType(.Items(i), ToolStripMenuItem).Checked Then
+                            ' Only the first checked item is reported.
                             Return i
                         End If
                     Catch ex As Exception

@@ -6,10 +6,10 @@ Partial Module PrimaryWindowTools
         If TypeOf tsi.Owner Is ContextMenuStrip Then
             Dim cms As ContextMenuStrip = CType(tsi.Owner, ContextMenuStrip)
             For i As Integer = 0 To cms.Items.Count - 1
-                ' Non-ToolStripButton items fail the cast and are skipped; the first checked index
+                ' Non-ToolStripMenuItem items fail the cast and are skipped; the first checked index
                 ' wins.
                 Try
-                    If CType(cms.Items(i), ToolStripButton).Checked Then
+                    If CType(cms.Items(i), ToolStripMenuItem).Checked Then
                         Return i
                     End If
                 Catch ex As Exception
