@@ -387,6 +387,24 @@ Friend Class PrintFormatForm
 		
 		Index = 0
 		
+		For Each var In pf.Special.Keys
+			If pf.Special(var).Show Then
+                'Add text to list
+                LST_Special.AFTListAdd(pf.Special(var).Text, Index)
+                'Enable selected switch
+                If pf.Special(var).Selected Then SelectedIndecies.Add(Index)
+                'Increment index
+                Index = Index + 1
+            End If
+        Next
+        LST_Special.SelectedIndex = -1
+
+        For Each SelectedIndex In SelectedIndecies
+            LST_Special.SetItemChecked(SelectedIndex, True)
+        Next
+
+        SelectedIndecies.Clear()
+		
 	End Sub
 	
 	''' <summary>
