@@ -325,6 +325,8 @@ Public Class PrintPageConfig
 
                 Cursor.Current = Cursors.Default
             Catch ex As Exception
+                FileClose(filnum)
+                Cursor.Current = Cursors.Default
                 MsgBox(ex.Message, , AFTAppName)
             End Try
         End If
@@ -356,18 +358,21 @@ Public Class PrintPageConfig
 
             Dim filnum As Integer
             filnum = FreeFile()
+            Try
             FileOpen(filnum, dlg.FileName, OpenMode.Output, OpenAccess.Default, OpenShare.Default)
             ' The header line and section header written here are what LoadHeadingData looks for
             ' when the file is read back.
             PrintLine(filnum, AppNameVer & "PrintPageConfig")
             PrintLine(filnum, DatabaseObj(1).GetDBSectionHeader(CDatabaseObject.dbFieldTypes.dbFieldPrintPageConfig, False))
             Call Dialog.SavePrintPageConfig(filnum)
+            Finally
             FileClose(filnum)
 
             'restore user configs
             PrintPageConfigs(FORMMDI.PrimaryWindowActive) = KeepOption.Clone
 
             Windows.Forms.Cursor.Current = Cursors.Default
+            End Try
         End If
     End Sub
 

@@ -347,6 +347,8 @@ Friend Class PrintPageConfig_Form
                 PrintPageConfig_Load(Nothing, Nothing)
                 System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
             Catch ex As Exception
+                FileClose(TempRecordFileNo)
+                System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
                 ShowMessage(ex, Me, "")
             End Try
         End If
@@ -373,17 +375,20 @@ Friend Class PrintPageConfig_Form
             ' dialog's config for the write, then restored so saving does not apply the edits.
             Dim KeepConfig As RENVEVIAPageConfig = PrintPageConfigs(FORMMDI.PrimaryWindowActive).Clone()
             PrintPageConfigs(FORMMDI.PrimaryWindowActive) = config.Clone()
-            Dim mystr As StreamWriter
+            Dim mystr As StreamWriter = Nothing
+            Try
             mystr = New StreamWriter(SaveDialog.FileName, False, Encoding.Default)
             ' These two header lines are what a load checks: section header 23 is read back by
             ' LoadHeadingData. Encoding.Default is the system ANSI code page.
             mystr.WriteLine(AppNameVer & "PrintPageConfig")
             mystr.WriteLine(ComponentData.DatabaseObj(1).GetDBSectionHeader(23, False))
             SavePrintPageConfig(mystr)
-            mystr.Close()
+            Finally
+            If mystr IsNot Nothing Then mystr.Close()
 
             PrintPageConfigs(FORMMDI.PrimaryWindowActive) = KeepConfig.Clone()
             System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+            End Try
         End If
     End Sub
 
