@@ -2,8 +2,8 @@ Friend Class PrintRangeForm
 	Inherits System.Windows.Forms.Form
 	
 	''' <summary>
-	''' Set True only by the Cancel button, which Escape also clicks through CancelButton; Load
-	''' clears it again.
+	''' Set True by the Cancel button, which Escape also clicks through CancelButton, or by any
+	''' close other than OK; Load clears it again.
 	''' </summary>
 	Private mvarCancelled As Boolean
 	'Before the dialog can be displayed, the calling code must initialize
@@ -24,6 +24,7 @@ Friend Class PrintRangeForm
 	End Sub
 	
 	Private Sub BTN_OK_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_OK.Click
+		Me.DialogResult = System.Windows.Forms.DialogResult.OK
 		Me.Close()
 	End Sub
 	
@@ -42,6 +43,7 @@ Friend Class PrintRangeForm
 	End Sub
 	
 	Private Sub PrintRangeForm_FormClosed(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+		If Me.DialogResult <> System.Windows.Forms.DialogResult.OK Then Cancelled = True
 		
 	End Sub
 	
