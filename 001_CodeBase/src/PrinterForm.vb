@@ -73,6 +73,8 @@ Partial Class PrinterForm
     ''' </summary>
     Private Sub PrinterForm_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         Dim doc As Printing.PrintDocument = PrinterMod.PrinterDoc
+        RemoveHandler doc.QueryPageSettings, AddressOf QueryPageSettings
+        RemoveHandler doc.EndPrint, AddressOf endPrint
         Diagram.RENVEVIAPageConfiguration.marginBottom = doc.DefaultPageSettings.Margins.Bottom
         Diagram.RENVEVIAPageConfiguration.marginLeft = doc.DefaultPageSettings.Margins.Left
         Diagram.RENVEVIAPageConfiguration.marginRight = doc.DefaultPageSettings.Margins.Right
@@ -510,6 +512,7 @@ Partial Class PrinterForm
             End If
 
         Catch ex As Exception
+            GetScale = 1
         End Try
     End Function
 
