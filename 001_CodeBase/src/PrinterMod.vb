@@ -662,6 +662,7 @@ Module PrinterMod
                     End If
                 Next
                 pgWS.Print()
+                If goi.Image IsNot Nothing Then goi.Image.Dispose()
 
                 PrintPageConfigs(1) = pgWS.RENVEVIAPageConfiguration.Clone
 
@@ -675,7 +676,7 @@ Module PrinterMod
                     Else
                         ' PAY ATTENTION HERE AND READ ABOVE CODE
                         Dim Bit1 As Bitmap, goo1 As GoText, gooBIG As GoText
-                        Bit1 = FORMWorkspace.DiagramWS.BackgroundImage
+                        Bit1 = FORMVisual.DiagramVR.BackgroundImage
                         goo1 = New GoText
                         gooBIG = New GoText
                         gooBIG.Bordered = False
@@ -748,6 +749,7 @@ Module PrinterMod
                                                 System.Drawing.Imaging.PixelFormat.Format32bppRgb)
                     Dim g As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(t1bitmap)
                     g.CopyFromScreen(CInt(pnt.X), CInt(pnt.Y), 0, 0, temprect.Size, CopyPixelOperation.SourceCopy)
+                    g.Dispose()
                     Application.DoEvents()
                     FORMGraph.PrintPReview = False
                     FORMGraph.pnlMultiGraph.Invalidate()
@@ -812,6 +814,7 @@ Module PrinterMod
                                 PrintPageConfigs(4) = pgGR.RENVEVIAPageConfiguration.Clone
                         End Select
                     End If
+                    t1bitmap.Dispose()
                 End If
 
             Case GlobalMod.PrimaryWindowEnum.MODEL_DATA_WINDOW
