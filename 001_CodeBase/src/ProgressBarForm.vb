@@ -30,6 +30,8 @@ Public Class ProgressBarForm
 
     Friend Sub ResetProgressBar()
         ProgBar.Value = 0
+        LBL_PercentageText.Text = "0%"
+        LBL_PercentageText.Refresh()
         Application.DoEvents()
     End Sub
     Friend Sub UpdateInfoLabelText(ByVal InfoLabelText As String)
