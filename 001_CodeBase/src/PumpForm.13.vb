@@ -535,7 +535,7 @@ Partial Friend Class PumpForm
             ' Each stored constraint name is looked up in the list and its item checked.
             For I = 1 To CurrentPump.NumConstraints
                 Index = CommonControls.Find_ListBox_ListIndex(LST_Constraints, CurrentPump.ConstraintName(I), False, False)
-                LST_Constraints.SetItemChecked(Index, True)
+                If Index >= 0 Then LST_Constraints.SetItemChecked(Index, True)
             Next I
 
             ' The selection buttons are enabled only when the list has items.
