@@ -241,7 +241,7 @@ Partial Friend Class PumpForm
                         ImpellerAdjust = CommonNumbers.CSingle(TXT_ImpellerTrim.Text, False, False) / .PumpConfig(.CurrentConfig).ImpellerDia
                     End If
 
-                    If ImpellerScale = 0.0# Then ImpellerScale = 1.0#
+                    If ImpellerAdjust = 0.0# Then ImpellerAdjust = 1.0#
                 End If
 
                 If IncludeImpActuator = True Then
@@ -379,7 +379,7 @@ Partial Friend Class PumpForm
                         If j = 2 Then
                             Call DrawXYDataOnGraph(theChart, RefTotalModifiedRawData, 2, False, 1, 1, "Original")
                             If FormJctObj.JPump.EfficiencyDataExists(0) = True And FormJctObj.JPump.PowerType = 0 Then
-                                Call DrawXYDataOnGraph(theChart, ModifiedRawDataSet, 2, False, 1, 1, "Original")
+                                Call DrawXYDataOnGraph(theChart, ModifiedRawDataSet, 2, False, 1, 1, "Modified")
                             ElseIf j = 2 Then
                                 Call DrawXYDataOnGraph(theChart, TotalModifiedRawData, 2, False, 1, 1, "Modified")
 
