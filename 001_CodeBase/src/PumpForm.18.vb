@@ -150,7 +150,7 @@ Error_Renamed:
 
     Private Sub OPT_Thermal_Adiabatic_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles OPT_Thermal_Adiabatic.CheckedChanged
 
-        If Not LoadFlag Then Exit Sub
+        If Not OPT_Thermal_Adiabatic.Checked Then Exit Sub
         LBL_PolytropicConstant.Enabled = False
         TXT_PolytropicConstant.Text = ""
         TXT_PolytropicConstant.Enabled = False
