@@ -53,6 +53,7 @@ Partial Friend Class PumpForm
 
 	Private Sub CMB_FourQuadDataSource_DrawItem(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DrawItemEventArgs) Handles CMB_FourQuadDataSource.DrawItem
 
+		If e.Index < 0 Then Exit Sub
 		Dim RedBrush As New System.Drawing.SolidBrush(System.Drawing.Color.Blue)
 		Dim BlackBrush As New System.Drawing.SolidBrush(System.Drawing.Color.Black)
 
@@ -75,6 +76,8 @@ Partial Friend Class PumpForm
               End Select
  
 		End With
+		RedBrush.Dispose()
+		BlackBrush.Dispose()
 
 	End Sub
 
