@@ -389,7 +389,7 @@ Module PUMPMod
         ElseIf B > 100 Then
             B = 100
         End If
-        If B < 100 Then
+        If B <= 100 Then
             CalcCHSolids = 1 - B / 100
         Else
             CalcCHSolids = 1
@@ -575,7 +575,10 @@ Module PUMPMod
                             Dim discard As Integer = 1
                             Dim root2 As rootEnum
                             root2 = FindAnotherRoot(PumpCurveConsts, CurveOrder, beforedot, xGuess, discard)
-                            If root2 = rootEnum.rootNone Then PumpCheckCode = False
+                            If root2 = rootEnum.rootNone Then
+                                PumpCheckCode = False
+                                Exit Select
+                            End If
                         End If
 
                         Dim PumpCurveSlopeFirstDeriv As Single = GetPolyFirstDerivative(beforedot, PumpCurveConsts, CurveOrder)
