@@ -124,7 +124,7 @@ Module QuarticSolution
             If Index <> 0 Then
                 R1 = RLast
                 S1 = SLast
-                GoTo 60
+                GoTo 40
             End If
             GoTo 20
         End If
@@ -299,10 +299,18 @@ Module QuarticSolution
         ' of the quartic (1), using Ferrari's method (section 7)
         SqR = Math.Sqrt(RMax)
         ' With SqR = Sqrt(RMax), y^4 + M1*y^2 + N1*y + K1 = (y^2 + SqR*y + D2)(y^2 - SqR*y + D3),
-        ' because D2 + D3 = M1 + RMax and D3 - D2 = N1/SqR. RMax must be positive for both the
-        ' root and the division.
-        Dim D2 As Double = (M1 + RMax - N1 / SqR) / 2
-        D3 = (M1 + RMax + N1 / SqR) / 2
+        ' because D2 + D3 = M1 + RMax and D3 - D2 = N1/SqR. When RMax is zero, N1 is zero and
+        ' D2 and D3 are the roots of t^2 - M1*t + K1 = 0 instead.
+        Dim D2 As Double
+        If SqR = 0 Then
+            D2 = M1 * M1 - 4 * K1
+            If D2 < 0 Then GoTo abort
+            D3 = (M1 + Math.Sqrt(D2)) / 2
+            D2 = (M1 - Math.Sqrt(D2)) / 2
+        Else
+            D2 = (M1 + RMax - N1 / SqR) / 2
+            D3 = (M1 + RMax + N1 / SqR) / 2
+        End If
 
         ' Check whether two of the quadratic roots are real
         Dim QA As Double = 1
@@ -434,14 +442,14 @@ abort:
         q = C2 * C2 - 4 * C1 * C3
 
         ' Real root
-        If q > 0 Then
+        If q >= 0 Then
             ' (See Numerical Recipes in Fortran, page 147)
-            q = -0.5 * (C2 + Math.Sign(C2) * Math.Sqrt(q))
+            q = -0.5 * (C2 + If(C2 < 0, -1, 1) * Math.Sqrt(q))
             ' Adding the root with C2's sign avoids cancellation, and X2 follows from X1*X2 =
             ' C3/C1. For x^2 - 3x + 2, q = 1, then q = 2, giving X1 = 2 and X2 = 1. A double root
-            ' (q = 0) is reported as nroot = 0.
+            ' (q = 0) is reported as two equal real roots.
             X1 = q / C1
-            X2 = C3 / q
+            If q <> 0 Then X2 = C3 / q
             nroot = 2
         End If
 
