@@ -76,8 +76,8 @@ Partial Friend Class QuickGraphForm
             If .Height < OrigFormHeight Then .Height = OrigFormHeight
 
             ' This keeps a 13-pixel margin. With a client width of 522 and Left of 8, the width is
-            ' 522 - 4 - 13 = 505.
-            GraphWidth = .ClientRectangle.Width - (GRA_Curve.Left / 2) - 13
+            ' 522 - 8 - 13 = 501.
+            GraphWidth = .ClientRectangle.Width - GRA_Curve.Left - 13
             GraphHeight = .ClientRectangle.Height - GRA_Curve.Top - 13
         End With
 
