@@ -132,7 +132,7 @@ Module READMOD
         If Asc(MyString) <> 0 Then ErrFlag = 1
         DatabaseReturn = InputString(FileNum, Length)
         'Remove the """ part of the file if there is one
-        If Asc(Left(DatabaseReturn, 1)) = 34 And Asc(Right(DatabaseReturn, 1)) = 34 Then
+        If Len(DatabaseReturn) > 0 AndAlso (Asc(Left(DatabaseReturn, 1)) = 34 And Asc(Right(DatabaseReturn, 1)) = 34) Then
             Length = Len(DatabaseReturn)
             If Length > 2 Then
                 DatabaseReturn = Mid(DatabaseReturn, 2, Length - 2)
