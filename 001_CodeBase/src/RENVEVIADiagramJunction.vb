@@ -374,8 +374,9 @@ Imports Northwoods.Go.Draw
                 ' the view's own selection; aIsSelected then feeds the lock icon test.
                 If view.Name = FORMWorkspace.DiagramWS.Name Or view.Name = "DiagramMap" Then   'Draw selection highlight box
                     If RENVEVIAPaintSelected Then
-                        Dim aPen As New Pen(New SolidBrush(view.PrimarySelectionColor), 2)
-                        g.DrawRectangle(aPen, Image.Left - 1, Image.Top - 1, Image.Width + 2, Image.Height + 2)
+                        Using aPen As New Pen(view.PrimarySelectionColor, 2)
+                            g.DrawRectangle(aPen, Image.Left - 1, Image.Top - 1, Image.Width + 2, Image.Height + 2)
+                        End Using
                         aIsSelected = True
                     End If
                 ElseIf view.Name = FORMVisual.DiagramVR.Name Then   'Draw VR Selection highlight box if only junction is selected
@@ -384,8 +385,9 @@ Imports Northwoods.Go.Draw
                         ' In the VR view the red box appears only when the VR label is the single
                         ' selected object.
                         If view.Selection.Count = 1 And view.Selection.Contains(DiagramVRLabel) Then
-                            Dim aPen As New Pen(New SolidBrush(Color.Red), 2)
-                            g.DrawRectangle(aPen, Image.Left - 1, Image.Top - 1, Image.Width + 2, Image.Height + 2)
+                            Using aPen As New Pen(Color.Red, 2)
+                                g.DrawRectangle(aPen, Image.Left - 1, Image.Top - 1, Image.Width + 2, Image.Height + 2)
+                            End Using
                         End If
                     End If
                 End If
@@ -407,13 +409,13 @@ Imports Northwoods.Go.Draw
                 Else
                     Try
                         If COMPDATA.WorkspacePref.ShowClosedJctBorder And RENVEVIAJunction.ModelStatus = StatusEnum.CLOSED Then
-                            Dim aPen As New Pen(New SolidBrush(COMPDATA.WorkspacePref.ClosedJctColor), 2)
-                            Dim aPenDec As New Pen(New SolidBrush(Color.White), 2)
+                            Using aPen As New Pen(COMPDATA.WorkspacePref.ClosedJctColor, 2), aPenDec As New Pen(Color.White, 2)
                             aPen.DashStyle = COMPDATA.WorkspacePref.ClosedPipeStyle
                             ' A solid white frame goes under the dashed coloured one so the dash
                             ' gaps show white. Both are inset 1 unit inside the icon.
                             g.DrawRectangle(aPenDec, Image.Left + 1, Image.Top + 1, Image.Width - 2, Image.Height - 2)
                             g.DrawRectangle(aPen, Image.Left + 1, Image.Top + 1, Image.Width - 2, Image.Height - 2)
+                            End Using
                         End If
                     Catch ex As Exception
 
