@@ -84,7 +84,7 @@ Partial Module RENVEVIAGraphFunctions
                         Else
                             ' When a timestep has fewer points than the grid, later positions take
                             ' its last value.
-                            If SecondIteratorIndex(TimeStepIndex) >= TempList(TimeStepIndex) Then
+                            If SecondIteratorIndex(TimeStepIndex) >= TempList(TimeStepIndex) - 1 Then
                                 CurrentTimeStepValue = AxDist(TimeStepIndex)(1)
                                 CurrentTimeStepExists = True
                             Else
