@@ -286,8 +286,6 @@ Partial Module RENVEVIAGraphFunctions
 						End If
 						If ShowCorrected Then SortedCurveList(SortedCurveList.Count - 1).Add(RENVEVIAGraphInstruction_PumpvSystem.PlotType.Corrected)
 						If ShowCorrection Then SortedCurveList(SortedCurveList.Count - 1).Add(RENVEVIAGraphInstruction_PumpvSystem.PlotType.Correction)
-						If ShowAOR Then SortedCurveList(SortedCurveList.Count - 1).Add(RENVEVIAGraphInstruction_PumpvSystem.PlotType.AOR)
-						If ShowPOR Then SortedCurveList(SortedCurveList.Count - 1).Add(RENVEVIAGraphInstruction_PumpvSystem.PlotType.POR)
 					End If
 					If ShowMinCurve Then
 						SortedCurveList.Add(SortedCurveList.Count, New List(Of PlotType))
