@@ -152,7 +152,7 @@ Partial Module RENVEVIAGraphFunctions
         ''' <summary>
         ''' Returns the names of plotted series whose Y values never rise above the
         ''' GetSpecialOutputFlags(4, False) value. Each name is preceded by a new line and "*".
-        ''' Returns an empty string when there are none. The series themselves stay in Series.
+        ''' Returns an empty string when there are none. The listed series are removed from Series.
         ''' </summary>
         Private Function ValidateSeriesData() As String
             'This procedure is a last safeguard against interpreting null data from renvevia.dll as 0s
@@ -186,6 +186,7 @@ Partial Module RENVEVIAGraphFunctions
 
             For Each graphseries As RENVEVIASeries In DeleteSeries
                 AllSeriesRemoved = AllSeriesRemoved & vbNewLine & "*" & graphseries.Name
+                Series.Remove(graphseries)
             Next
 
             Return AllSeriesRemoved
