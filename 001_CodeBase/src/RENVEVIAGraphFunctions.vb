@@ -97,7 +97,8 @@ Partial Module RENVEVIAGraphFunctions
 						ListX.Add(tValueY(j) * XMultiplier)
 						ListY.Add(convVal)
 					Else
-						ListX.Add(Single.NaN)
+						ListX.Add(tValueY(j) * XMultiplier)
+						ListY.Add(Single.NaN)
 					End If
 
 				Next
@@ -164,9 +165,14 @@ Partial Module RENVEVIAGraphFunctions
 
 			Dim JctNum As Integer = JctObj(jctIndex).Number
 
-			Dim Temp(1) As Single
+			Dim Temp(NumPoints) As Single
 			Dim tValueY(NumPoints) As Single
 			Dim XValue As Integer
+			Dim jctTransientIndex As Integer = TransOutFile.GetObjIndexFromTag(TransObjTypeEnum.TransObjTypeJct, JctNum, 0)
+			TransOutFile.GetRangeValues(TransObjTypeEnum.TransObjTypeJct, jctTransientIndex, ParamInfo.ParameterID, XValue,
+									   Temp, startTimeSeconds, stopTimeSeconds,
+									   -1, -1, "None", True, True,
+									   tValueY)
 			If XValue > NumPoints Then CommonFiles.WriteLog()
 
 			Dim ListX As New List(Of Single)
@@ -174,16 +180,17 @@ Partial Module RENVEVIAGraphFunctions
 
 			For j As Integer = 1 To NumPoints
 				Select Case ParamInfo.ParameterID
-					Case TransientOutputJunctionParameterIds.pBubbleParam, _
-					  TransientOutputJunctionParameterIds.pXAvgParam, _
-					  TransientOutputJunctionParameterIds.pPressureParam, _
-					  TransientOutputJunctionParameterIds.fluidViscosityParam, _
+					Case TransientOutputJunctionParameterIds.fluidViscosityParam, _
 					  TransientOutputJunctionParameterIds.massFractionEnthalpyParam, _
 					  TransientOutputJunctionParameterIds.massFractionSoluteParam, _
 					  TransientOutputJunctionParameterIds.ArtificialViscosityParam, _
 					  TransientOutputJunctionParameterIds.InterfaceEnergyExchangeParam, _
 					  TransientOutputJunctionParameterIds.InterfaceMassExchangerParam, _
 					  TransientOutputJunctionParameterIds.NetHeatLoadParam
+						'Nothing more to do
+					Case TransientOutputJunctionParameterIds.pBubbleParam, _
+					  TransientOutputJunctionParameterIds.pXAvgParam, _
+					  TransientOutputJunctionParameterIds.pPressureParam
 						If Not IsPressAbsolute(ParamInfo.YUnits) Then
 							' Junction ambient pressure is taken from its elevation, not from a
 							' pipe index as for pipes.
