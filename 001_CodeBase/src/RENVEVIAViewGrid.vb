@@ -439,10 +439,13 @@ Imports Northwoods.Go.Draw
 
         p2.Color = FORMWorkspace.DiagramWS.GridMajorLineColor
         p2.Width = 2
+        p2.DashStyle = dashstyle
         p1.Color = FORMWorkspace.DiagramWS.GridMajorLineColor
         p1.Width = 0
-        p3.Color = FORMWorkspace.DiagramWS.GridLineColor
+        p1.DashStyle = dashstyle
+        p3.Color = linecolor
         p3.Width = 0
+        p3.DashStyle = dashstyle
 
         With graphicsobject
             'Diamond
