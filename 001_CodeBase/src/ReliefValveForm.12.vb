@@ -182,9 +182,9 @@ Partial Friend Class ReliefValveForm
             ' forced off.
             If Not OPT_OpenType_Pressure.Checked Then
                 OPT_OpenType_Pressure.Checked = True
-                OPT_OpenType_Snap.Enabled = False
-                OPT_OpenType_Time.Enabled = False
             End If
+            OPT_OpenType_Snap.Enabled = False
+            OPT_OpenType_Time.Enabled = False
 
             PIC_SetPressure.Enabled = False
             PIC_SetPressure.BackColor = System.Drawing.SystemColors.Control
