@@ -346,11 +346,13 @@ ExitSub:
                     TempRawDataObj = Nothing
                 End If
             End With
+            CurveConfigFrm.Dispose()
             Exit Sub
         End If
 
         'add curve data to junction
         CurveConfigFrm.XferJctDataFromForm(Me)
+        CurveConfigFrm.Dispose()
 
         'update junction curve function
         LossControlArrangement(Me, 1)
