@@ -631,7 +631,7 @@ Partial Class ReliefValveForm
 		Me.OPT_OpeningLimit_Always.Size = new System.Drawing.Size(58, 17)
 		Me.OPT_OpeningLimit_Always.TabIndex = 212
 		Me.OPT_OpeningLimit_Always.TabStop = true
-		Me.OPT_OpeningLimit_Always.Tag = "1"
+		Me.OPT_OpeningLimit_Always.Tag = "0"
 		Me.OPT_OpeningLimit_Always.Text = "Always"
 		Me.OPT_OpeningLimit_Always.UseVisualStyleBackColor = true
 		'
