@@ -141,7 +141,7 @@ Partial Friend Class ReliefValveForm
 
 
                 Select Case GetOption(FRM_LossModel, -1)
-                    Case 0, 7
+                    Case 0, 5, 7, 8
                         TXT_xt.BackColor = InputColor
                 End Select
 
