@@ -587,6 +587,7 @@ Partial Friend Class ReliefValveForm
 		
 		Frm = New GeneralJunctionOptimizationForm
 		Frm.ShowDialog(Me)
+		Frm.Dispose()
 		
 		CurrentCount = 0
 		With LST_Constraints
@@ -622,6 +623,7 @@ Partial Friend Class ReliefValveForm
 		
 		' Cancel leaves the coefficient boxes unchanged.
 		If Frm.DialogResult = System.Windows.Forms.DialogResult.Cancel Then
+			Frm.Dispose()
 			Exit Sub
 		End If
 		
@@ -634,6 +636,7 @@ Partial Friend Class ReliefValveForm
 		If Frm.FD > 0 Then TXT_FD.Text = ToSTR(Frm.FD)
 		If Frm.FL > 0 Then TXT_FL.Text = ToSTR(Frm.FL)
 		If Frm.XT > 0 Then TXT_xt.Text = ToSTR(Frm.XT)
+		Frm.Dispose()
 		
 	End Sub
 End Class
