@@ -166,7 +166,7 @@ Partial Friend Class ReliefValveForm
                 ' below for the active tab.
                 Grid.Clear(C1.Win.C1FlexGrid.ClearFlags.Content)
 
-                If TAB_Specs.SelectedTab Is TAB_ValveModel Then
+                If TAB_Specs.SelectedTab Is TAB_LossModel Then
                     Select Case CommonControls.GetOption(FRM_LossModel)
                         ' Only Cv gets the extra header columns. Loss models other than Cv, Kv and
                         ' K get no named multiplier column.
