@@ -446,10 +446,10 @@ Partial Friend Class ReliefValveForm
                 TAB_TransientData_ClosingTransient.TabVisible = True
                 TAB_TransientData.SelectedTab = TAB_TransientData_OpeningTransient
 
-                ' Timed opening with Never closing leaves transient input disabled. This matches
-                ' the snap/never branch, not the other timed-opening branches.
-                CommonControls.EnableControlsInContainer(Me, FRM_ApplyTransient, False, False, True)
-                CommonControls.EnableControlsInContainer(Me, FRM_TransientData, False, False, True)
+                ' Timed opening with Never closing enables transient input, as in the other
+                ' timed-opening branches.
+                CommonControls.EnableControlsInContainer(Me, FRM_ApplyTransient, True, False, True)
+                CommonControls.EnableControlsInContainer(Me, FRM_TransientData, True, False, True)
 
                 PIC_PressureIllustration.Image = IMG_PressureIllustrations.Images(6)
             End If
