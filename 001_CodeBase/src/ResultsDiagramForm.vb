@@ -1039,7 +1039,7 @@ Public Class ResultsDiagramForm
                         Case 2
                             Num = GetOutputParameterOrder(objtypesEnum.objtypePipe, 4)
                         Case 1
-                            Num = GetOutputParameterOrder(objtypesEnum.objtypePipe, 1)
+                            Num = GetOutputParameterOrder(objtypesEnum.objtypePipe, 3)
                         Case 42
                             Num = GetOutputParameterOrder(objtypesEnum.objtypePipe, 8)
                         Case 43
