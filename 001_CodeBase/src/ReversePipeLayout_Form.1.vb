@@ -56,7 +56,7 @@ Partial Class TransferPipeLayout_Form
     ''' </summary>
     Public Sub DrawCell(ByVal grd As C1FlexGridClassic, ByVal e As C1.Win.C1FlexGrid.OwnerDrawCellEventArgs)
         Try
-            Dim sf As New StringFormat
+            Using sf As New StringFormat
             sf.LineAlignment = StringAlignment.Center
 
             If e.Row = 0 Then
@@ -133,6 +133,7 @@ Partial Class TransferPipeLayout_Form
                         End If
                 End Select
             End If
+            End Using
         Catch ex As Exception
             'unload error
         End Try
@@ -297,6 +298,7 @@ Partial Class TransferPipeLayout_Form
         For Each thisLine In lstProperties.Items
             message = message & thisLine
         Next
+        If String.IsNullOrEmpty(message) Then Exit Sub
         Clipboard.SetText(message)
         ShowMessage("Information copied to clipboard.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, , MessageBoxDefaultButton.Button1, Nothing)
     End Sub
@@ -401,6 +403,7 @@ Partial Class TransferPipeLayout_Form
         frm_Pipe_Materials.InitializeForm(Me)
         frm_Pipe_Materials.StartPosition = FormStartPosition.CenterScreen
         frm_Pipe_Materials.ShowDialog()
+        frm_Pipe_Materials.Dispose()
 
     End Sub
     Private Sub grdPCFObjects_PrintPage(sender As Object, e As PrintPageEventArgs) Handles grdPCFObjects.PrintPage
@@ -491,5 +494,6 @@ Friend Class TempGroup
         pn.DashStyle = System.Drawing.Drawing2D.DashStyle.Dot
         ' Draws a dotted frame 4 units outside the node's bounds on every side.
         g.DrawRectangle(pn, MyBase.Position.X - 4, MyBase.Position.Y - 4, rect.Width + 8, rect.Height + 8)
+        pn.Dispose()
     End Sub
 End Class
