@@ -23,6 +23,18 @@ Public Class ScenarioCompare_Form
   Dim AdjustControlsOnCompareClick As Boolean = False
   Dim SuppressToggleEvent As Boolean = False
 
+  ''' <summary>
+  ''' Builds an icon that owns its own handle and releases the temporary handle and bitmap.
+  ''' </summary>
+  Private Function MakeOwnedIcon(ByVal Bmp As System.Drawing.Bitmap) As Global.System.Drawing.Icon
+    Using Bmp
+      Dim hIcon As IntPtr = Bmp.GetHicon()
+      Dim Result As Global.System.Drawing.Icon = CType(Global.System.Drawing.Icon.FromHandle(hIcon).Clone(), Global.System.Drawing.Icon)
+      DestroyIcon(hIcon)
+      Return Result
+    End Using
+  End Function
+
   Private Sub BTN_Compare_Click(sender As System.Object, e As System.EventArgs) Handles BTN_Compare.Click
     If AncestralDataSelect.NumScenariosSelectedInTree(Nothing) < 2 Then
       ShowMessage("At least two scenarios must be selected from the tree in order to compare", Windows.Forms.MessageBoxButtons.OK,
@@ -89,7 +101,7 @@ Public Class ScenarioCompare_Form
     LoadFlag = False
 
     Me.Text = "Scenario Comparison - Comparison Grid"
-    Me.Icon = Global.System.Drawing.Icon.FromHandle(My.Resources.Resources.renvevia_16x16_Compare.GetHicon())
+    Me.Icon = MakeOwnedIcon(My.Resources.Resources.renvevia_16x16_Compare)
     Me.ShowIcon = True
     Me.ControlBox = True
 
@@ -100,9 +112,9 @@ Public Class ScenarioCompare_Form
   End Sub
 
   Private Sub BTN_Cancel_Click(sender As System.Object, e As System.EventArgs) Handles BTN_Close.Click
-    ' Syncs the toggles from the grid's actual mode before saving, so the stored preferences match
-    ' what was shown.
-    GetDifferenceVisibilityMode()
+    ' While the grid is showing, syncs the toggles from the grid's actual mode before saving, so the
+    ' stored preferences match what was shown.
+    If ViewIsShowing Then GetDifferenceVisibilityMode()
 
     'Write data to GeneralPref structure
     GeneralPref.ScenCompareShowAllObjs = TOG_ShowNoDiffRows.IsOn
@@ -146,7 +158,7 @@ Public Class ScenarioCompare_Form
     ViewIsShowing = False
 
     Me.Text = "Scenario Comparison - Selection"
-    Me.Icon = Global.System.Drawing.Icon.FromHandle(My.Resources.Resources.renvevia_16x16_CompareEdit.GetHicon())
+    Me.Icon = MakeOwnedIcon(My.Resources.Resources.renvevia_16x16_CompareEdit)
     Me.ShowIcon = True
     Me.ControlBox = True
     Me.MaximizeBox = False
@@ -198,7 +210,7 @@ Public Class ScenarioCompare_Form
 
 
     Me.Text = "Scenario Comparison - Selection"
-    Me.Icon = Global.System.Drawing.Icon.FromHandle(My.Resources.Resources.renvevia_16x16_CompareEdit.GetHicon())
+    Me.Icon = MakeOwnedIcon(My.Resources.Resources.renvevia_16x16_CompareEdit)
     Me.ShowIcon = True
     Me.ControlBox = True
 
