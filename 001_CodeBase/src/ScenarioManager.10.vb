@@ -36,8 +36,8 @@ Partial Friend Class ScenarioManager
 
         ' GetStringData moves these pointers. The field 76 code below treats them as 1-based
         ' positions.
-        StartPtrP = 0                           'point to start of string
-        StartPtrS = 0                           'point to start of string
+        StartPtrP = 1                           'point to start of string
+        StartPtrS = 1                           'point to start of string
 
         BuildPipeScenarioData = ""              'initialized
 
@@ -391,7 +391,7 @@ Partial Friend Class ScenarioManager
         End If
         If ActionType = 4 And ScenarioDataOrig = datasourceEnum.datasourceScenario Then
             'replace the data origin value
-            AllJctTypeObj.SetDataOrigin(ii, ScenarioName)
+            PipeObj(0).SetDataOrigin(ii, ScenarioName)
         End If
         For ii = 53 To 73
             GetStringData(ScenarioString, StartPtrS, LenP, FieldStringS, NoReportS, True)
@@ -687,6 +687,10 @@ Partial Friend Class ScenarioManager
             CompareDataString(ActionType, BuildPipeScenarioData, FieldStringS, FieldStringP, _
                 ScenarioDataOrig, ParentDataOrig, NoReportS, NoReportP, 0)
 
+            If ActionType = 4 And ScenarioDataOrig = datasourceEnum.datasourceScenario Then
+                'replace the data origin value
+                PipeObj(0).SetDataOrigin(FieldPtrS, ScenarioName)
+            End If
         Next
 
         For ii = 134 To 136
