@@ -232,13 +232,13 @@ Partial Friend Class ScenarioManager
                 ShowMessage(msg, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Exclamation, Nothing, HelpSource.HelpEnum.helpNone, System.Windows.Forms.MessageBoxDefaultButton.Button1, Nothing)
 
                 LoadNewScenario("", True)
-            Else
+            ElseIf ScenarioPathName <> mvarScenario(1).FullPath Then
                 msg = "There has been an error loading a scenario. The Base Scenario will now be loaded."
                 ShowMessage(msg, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Exclamation, Nothing, HelpSource.HelpEnum.helpNone, System.Windows.Forms.MessageBoxDefaultButton.Button1, Nothing)
 
                 ' With LoadLast = True, the recursive call takes its path from mvarLastScenario,
                 ' so that is set first.
-                mvarLastScenario = mvarScenario(1).Name
+                mvarLastScenario = mvarScenario(1).FullPath
                 LoadNewScenario(mvarLastScenario, True)
             End If
         Else
