@@ -45,8 +45,8 @@ Partial Friend Class ScenarioManager
         For ScenNum = 1 To NumScenariosInFile
             GetInputLine("Scenario #" & ToSTR(ScenNum), LineNum, CommandLine, ErrLocation)
             If LineNum = 0 And AllRequired Then Exit Sub 'Could not read this data
-            ' A missing scenario line that is not required is skipped.
-            If LineNum <= 0 Then Continue For
+            ' A missing scenario line that is not required ends the scenario list there.
+            If LineNum <= 0 Then NumScenariosInFile = ScenNum - 1 : Exit For
             FieldNum = 1
             GetStringData(CommandLine, FieldNum, Index, ScenDescTemp, FieldLength, True)
             GetStringData(CommandLine, FieldNum, Index, ScenNameTemp, FieldLength, True)
@@ -164,12 +164,12 @@ Partial Friend Class ScenarioManager
                     ' becomes "None".
                     If Not FileExists(ScenarioMgr.Scenario(ScenNum).KBaseOutputFileNameFullPath) Then
                         'Try searching on the underscore for an old file name
-                        ScenMinorPathIndex = ScenarioMgr.Scenario(ScenNum).KBaseOutputFileName.Length - 6 'Change in 4.3.51, for file names of the form RUN#.KBaseA, rather than the old form RUN#.Osf.KBaseA
+                        ScenMinorPathIndex = Math.Max(ScenarioMgr.Scenario(ScenNum).KBaseOutputFileName.Length - 6, 1) 'Change in 4.3.51, for file names of the form RUN#.KBaseA, rather than the old form RUN#.Osf.KBaseA
                         ' Substring is 0-based, so the loop stops with the index on the underscore
                         ' itself, or at 1 if no underscore is found. The search starts 6
                         ' characters before the end; for a 20-character name it begins at index
                         ' 14.
-                        Do Until ScenMinorPathIndex = 1 Or ScenarioMgr.Scenario(ScenNum).KBaseOutputFileName.Substring(ScenMinorPathIndex, 1) = "_"
+                        Do Until ScenMinorPathIndex <= 1 OrElse ScenarioMgr.Scenario(ScenNum).KBaseOutputFileName.Substring(ScenMinorPathIndex, 1) = "_"
                             ScenMinorPathIndex = ScenMinorPathIndex - 1 'This loop leaves ScenMinorPath index at the position of the underscore
                         Loop
                         ScenNameTemp = RightX(ScenarioMgr.Scenario(ScenNum).KBaseOutputFileName, ScenMinorPathIndex)
@@ -324,6 +324,7 @@ Partial Friend Class ScenarioManager
             If ReadError > 0 Then GoTo ErrHandler
             FORMMDI.displayStatus("Reading Scenario #" & ToSTR(Scen) & " of " & ToSTR(mvarNumScenarios) & " -- Junction Data")
             ReadError = mvarScenario(Scen).ReadScenarioJctData(FileNum, OrigFileAppNum, OrigFileVer)
+            If ReadError <> 0 Then GoTo ErrHandler
             Application.DoEvents()
             If Not FormCancelGlobal Is Nothing Then If FormCancelGlobal.DialogResult = DialogResult.Cancel Then Exit Function
 
@@ -334,6 +335,7 @@ Partial Friend Class ScenarioManager
             If ReadError > 0 Then GoTo ErrHandler
             FORMMDI.displayStatus("Reading Scenario #" & ToSTR(Scen) & " of " & ToSTR(mvarNumScenarios) & " -- Pipe Data")
             ReadError = mvarScenario(Scen).ReadScenarioPipeData(FileNum, OrigFileAppNum, OrigFileVer)
+            If ReadError <> 0 Then GoTo ErrHandler
         Next Scen
 
         'Before scenarios are created
