@@ -30,9 +30,9 @@ Partial Friend Class ScenarioManager
         ElseIf ((OrigFileAppNum = appNumbers.appNumberArrow) And (OrigFileVer >= 5)) Then
             Expected = False
         Else
+            ' The version is rounded into the extension, so version 8 gives ".bak_A8".
+            IDstring = ".bak_A" & OrigFileVer.ToString("##")
             If Not BatchFlagConvertFiles Then
-                ' The version is rounded into the extension, so version 8 gives ".bak_A8".
-                IDstring = ".bak_A" & OrigFileVer.ToString("##")
                 ' Older files show one decimal in the prompt: version 4.5 shows as "4.5" and
                 ' version 4 as "4.0". Others show as whole numbers, so version 9 shows as "9".
                 If ((OrigFileVer <= 7) And (OrigFileAppNum = appNumbers.appNumberFathom)) Or ((OrigFileVer <= 4) And (OrigFileAppNum = appNumbers.appNumberArrow)) Or ((OrigFileVer <= 4) And (OrigFileAppNum = appNumbers.appNumberImpulse)) Then
