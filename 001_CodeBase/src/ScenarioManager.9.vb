@@ -499,7 +499,7 @@ Partial Friend Class ScenarioManager
                             PLastToken = 1
                             PToken = ""
                         End If
-                    ElseIf SVG1AppNumber = 6 And SCodeValue = 26 And SVG1AppID = 2 Then
+                    ElseIf SVG1AppNumber = 6 And SCodeValue = 26 And PVG1AppID = 2 Then
                         ModelFileRead_Mod.GetStringData(ParentString, PBranches, btable, PToken, PLastToken, True)
                     ElseIf SCodeValue <> 17 And PVG1AppID >= 3 Or PVG1AppID >= 4 Then
                         ModelFileRead_Mod.GetStringData(ParentString, PBranches, btable, PToken, PLastToken, True)
