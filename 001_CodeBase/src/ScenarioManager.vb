@@ -179,9 +179,9 @@ Partial Friend Class ScenarioManager
             ' Update LastScenario
             Dim LastScenarioIndex As Integer = .GetScenarioIndex(.mvarLastScenario)
             If LastScenarioIndex = Scenario1Index Then
-                .mvarLastScenario = .mvarScenario(Scenario2Index).FullPath
-            ElseIf LastScenarioIndex = Scenario2Index Then
                 .mvarLastScenario = .mvarScenario(Scenario1Index).FullPath
+            ElseIf LastScenarioIndex = Scenario2Index Then
+                .mvarLastScenario = .mvarScenario(Scenario2Index).FullPath
             End If
 
             ' Update CurrentNumber
