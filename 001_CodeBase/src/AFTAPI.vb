@@ -880,7 +880,7 @@ Module AFTAPI
                 .LoadSelectedScenario(.TVW_Scenarios, False)
 
                 'Set clone's shown annotaiton indicators to be identical to the original
-                AnnotationMgr.SetShownAnnotSameAsScenario(CloneToParentFullPath, .CurrentScenarioPath)
+                AnnotationMgr.SetShownAnnotSameAsScenario(CloneFromFullPath, .CurrentScenarioPath)
             End With
             Cursor.Current = Cursors.Default
 

@@ -160,7 +160,7 @@ Friend Class ScenarioMgrControl
         LoadSelectedScenario(TVW_Scenarios, False)
 
         'Copy the annotations visibility to be like the source scenario
-        COMPDATA.AnnotationMgr.SetShownAnnotSameAsScenario(LocalParentScenario, mvarCurrentScenarioPath)
+        COMPDATA.AnnotationMgr.SetShownAnnotSameAsScenario(COMPDATA.ScenarioMgr.Scenario(LocalScenarioIndex).FullPath, mvarCurrentScenarioPath)
 
 
         Cursor.Current = System.Windows.Forms.Cursors.Default
@@ -754,7 +754,7 @@ Friend Class ScenarioMgrControl
                 CurrentNode = LocalNode.FirstNode
                 TempFileName = COMPDATA.ScenarioMgr.Scenario(TempScenario _
                 ).TransientOutputFileNameFullPath
-                DeleteFile(TempFileName)
+                If Not DeletePFAScenarioOnly Then DeleteFile(TempFileName)
                 DeleteScenarioRecursive(TempScenario, False, DeletePFAScenarioOnly)
                 ' Walks the remaining siblings after the first child. TVNode_Renamed starts at 0,
                 ' the first child's index. With three children at indices 0, 1 and 2, the first is
@@ -768,7 +768,7 @@ Friend Class ScenarioMgrControl
                     TempScenario = COMPDATA.ScenarioMgr.GetScenarioIndex(CurrentNode.FullPath)
                     TempFileName = COMPDATA.ScenarioMgr.Scenario(TempScenario _
                     ).TransientOutputFileNameFullPath
-                    DeleteFile(TempFileName)
+                    If Not DeletePFAScenarioOnly Then DeleteFile(TempFileName)
                     DeleteScenarioRecursive(TempScenario, False, DeletePFAScenarioOnly)
                 Loop
             End If
@@ -1056,8 +1056,8 @@ Friend Class ScenarioMgrControl
         'when the right mouse button is clicked, select the node in the tree so that the right button menu can be shown
         Dim clickPoint As Point = e.Location
         Dim node As Windows.Forms.TreeNode = TVW_Scenarios.GetNodeAt(clickPoint)
-        ' GetNodeAt returns Nothing over empty space, which clears the selection.
-        TVW_Scenarios.SelectedNode = node
+        ' GetNodeAt returns Nothing over empty space, which keeps the current selection.
+        If node IsNot Nothing Then TVW_Scenarios.SelectedNode = node
         ' No context menu in the viewer version.
         If e.Button = Windows.Forms.MouseButtons.Right And Not ViewerVersion Then
             'if the mouse is clicked on the right over a tree view node
