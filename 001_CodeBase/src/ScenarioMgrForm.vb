@@ -220,7 +220,7 @@ Friend Class ScenarioMgrForm
         End If
         ' The index test catches a workspace scenario that was among the deleted children, whose
         ' path no longer resolves.
-        If (mvarWorkspaceScenarioPath = SelectedScenarioPath) Or ((ScenarioMgr.GetScenarioIndex(mvarWorkspaceScenarioPath) = 0)) Then
+        If ScenarioMgr.GetScenarioIndex(mvarWorkspaceScenarioPath) = 0 Then
             ' Current Scenario was deleted. Set it to the base scenario.
             With ScenarioMgr
                 Call .LoadNewScenario(.Scenario(1).FullPath, False)
@@ -550,7 +550,7 @@ Friend Class ScenarioMgrForm
             If scenIndex = 1 Then .DontAllowOnlyNumeric = True
             With .TXT_Name
                 .Text = oldScenario
-                .SelectionStart = 1
+                .SelectionStart = 0
                 .SelectionLength = Len(oldScenario)
             End With
             Response = .ShowDialog
@@ -923,9 +923,9 @@ Friend Class ScenarioMgrForm
       Dim ScenarioIndex = ScenarioMgr.GetScenarioIndex(sp)
       Dim PaintColor As Color
       PaintColor = Color.Blue
-      ' Only a state of exactly Selected switches to ControlText. Otherwise a scenario whose
+      ' Any state that includes Selected switches to ControlText. Otherwise a scenario whose
       ' transient output file exists is drawn blue.
-      If e.State = TreeNodeStates.Selected Then PaintColor = SystemColors.ControlText
+      If (e.State And TreeNodeStates.Selected) <> 0 Then PaintColor = SystemColors.ControlText
       If ScenarioIndex > 0 Then
         If ScenarioMgr.Scenario(ScenarioIndex).TransientOutputFileNameFullPath Is Nothing Then
           e.Node.ForeColor = SystemColors.ControlText
@@ -969,6 +969,7 @@ Friend Class ScenarioMgrForm
     ' The node under the cursor is selected before the menu opens, so menu actions act on the
     ' clicked node. GetNodeAt returns Nothing over empty space.
     Dim selectedNode As TreeNode = TVW_Scenarios.GetNodeAt(e.Location)
+    If selectedNode Is Nothing Then Exit Sub
     TVW_Scenarios.SelectedNode = selectedNode
     ' The right-click menu shows Create Child, which BTN_Other_Click hides because a Create Child
     ' button already exists. In ViewerVersion no menu is shown.
