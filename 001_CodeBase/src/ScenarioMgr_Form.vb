@@ -99,7 +99,7 @@ Friend Class ScenarioMgr_Form
             .CharsNotAllowed = ScenarioMgr.ScenarioPathSeparator
             With .TXT_Name
                 .Text = s
-                .SelectionStart = 1
+                .SelectionStart = 0
                 .SelectionLength = s.Length
             End With
 
@@ -143,10 +143,10 @@ Friend Class ScenarioMgr_Form
         'reload proper scenario
         If mvarNeedToReloadScenario Then
             ' CurrentPathName is set before LoadNewScenario, in the same order as
-            ' BTN_SwitchToScenario_Click. What loads is the path selected in this dialog, which
+            ' BTN_SwitchToScenario_Click. What loads is the tracked workspace path, which
             ' need not be the scenario that was the workspace on opening.
-            ScenarioMgr.CurrentPathName = mvarCurrentScenarioPath
-            Call ScenarioMgr.LoadNewScenario(mvarCurrentScenarioPath, False, False)
+            ScenarioMgr.CurrentPathName = mvarWorkspaceScenarioPath
+            Call ScenarioMgr.LoadNewScenario(mvarWorkspaceScenarioPath, False, False)
         End If
 
         ' The main window's scenario tree is refreshed on every close, whether or not anything was
@@ -252,7 +252,7 @@ Friend Class ScenarioMgr_Form
                     mvarCurrentScenarioPath = mvarWorkspaceScenarioPath
                 End If
 
-                If mvarWorkspaceScenarioPath = s Or ScenarioMgr.GetScenarioIndex(mvarWorkspaceScenarioPath) = 0 Then
+                If ScenarioMgr.GetScenarioIndex(mvarWorkspaceScenarioPath) = 0 Then
                     ' The index test catches a workspace scenario that was one of the removed
                     ' children.
                     ScenarioMgr.LoadNewScenario(ScenarioMgr.Scenario(1).FullPath, False, False)
@@ -618,7 +618,7 @@ Friend Class ScenarioMgr_Form
             If i = 1 Then .DontAllowOnlyNumericNames = True
             With .TXT_Name
                 .Text = sOldName
-                .SelectionStart = 1
+                .SelectionStart = 0
                 .SelectionLength = sOldName.Length
             End With
 
@@ -1008,7 +1008,10 @@ Friend Class ScenarioMgr_Form
         ' RenameScenario returns 0 on success. Any other result cancels the edit so the node keeps
         ' its old text.
         If j = 0 Then
-            mvarCurrentScenarioPath = ScenarioMgr.CurrentPathName
+            mvarCurrentScenarioPath = ScenarioMgr.Scenario(i).FullPath
+            If mvarWorkspaceScenarioPath = s Then
+                mvarWorkspaceScenarioPath = mvarCurrentScenarioPath
+            End If
             Call LoadScenarioTreeView()
         Else
             e.CancelEdit = True
@@ -1082,7 +1085,7 @@ Friend Class ScenarioMgr_Form
 
         ' Selecting before the menu opens makes every menu action work on the node that was
         ' clicked, not the previous selection.
-        Me.TVW_Scenarios.SelectedNode = tnode
+        If tnode IsNot Nothing Then Me.TVW_Scenarios.SelectedNode = tnode
 
         ' The viewer version gets no context menu, matching the controls disabled in Load.
         If e.Button = Windows.Forms.MouseButtons.Right And Not GlobalDeclarations.ViewerVersion Then
