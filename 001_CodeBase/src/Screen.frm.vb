@@ -98,6 +98,7 @@ ErrHandler:
             msg = msg & " custom loss coefficient select the Custom type screen."
             MsgBox(msg, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, AFTAppName)
             KeyCode = 0
+            eventArgs.Handled = True
         End If
     End Sub
 
@@ -267,7 +268,7 @@ ErrHandler:
 		
 		' The fit type is only reset on user action, so a stored fit type survives while the form
 		' is loading.
-		If LoadFlag = False Then FormJctObj.SpecificJunctionType.CurveFitType = curvefittypeEnums.curvefittypePolynomial
+		If LoadFlag = False And OPT_Loss_KConstant.Checked = True Then FormJctObj.SpecificJunctionType.CurveFitType = curvefittypeEnums.curvefittypePolynomial
 		Call LossControlArrangement(Me, 0) 'constant K loss selected, af still have variations on polynomial curve fit types
 		LBL_Loss.Text = "&K:"
 		
@@ -364,6 +365,7 @@ ErrHandler:
 	
 	Private Sub OPT_ScreenType_Standard_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles OPT_ScreenType_Standard.CheckedChanged
 		If EXE_Mode = True Then On Error Resume Next
+		If OPT_ScreenType_Standard.Checked = False Then Exit Sub
         If LoadFlag = False Then Call ChkCustomVal(CMB_CustomList)
         Call EnableControlsInContainer(Me, FRM_ScreenDimensions, True, Not LoadFlag, True)
 		' Standard screens allow only a constant K, so the resistance curve option is disabled.
