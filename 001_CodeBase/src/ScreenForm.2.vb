@@ -673,6 +673,7 @@ Partial Friend Class ScreenForm
     End If
     Dim Form As New GeneralJunctionOptimizationForm
     Form.ShowDialog(Me)
+    Form.Dispose()
 
 
     ' Checked names are saved before the list is reloaded, because reloading loses the checks.
