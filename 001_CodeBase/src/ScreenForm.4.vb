@@ -496,6 +496,9 @@ Partial Friend Class ScreenForm
                     LBL_AreaRatioUpstream.BackColor = SelBack
                     TXT_Loss.BackColor = SelBold
                     TXT_FlowArea.BackColor = SelBold
+                    TXT_R_D.BackColor = If(TXT_R_D.Enabled, SelBold, SelBack)
+                    TXT_ElevationOut.BackColor = If(TXT_ElevationOut.Enabled, SelBold, SelBack)
+                    TXT_UserBaseArea.BackColor = If(TXT_UserBaseArea.Enabled, SelBold, SelBack)
                 End If
 
             Case System.Windows.Forms.Keys.K
