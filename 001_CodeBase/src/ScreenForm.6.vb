@@ -123,6 +123,7 @@ Partial Friend Class ScreenForm
         Dim dam As New DesignAlertMgrFrm()
         dam.HideObjectList = True
         dam.ShowDialog(Me)
+        dam.Dispose()
         DesignAlertMgr.FillDesignAlertCheckedList(LST_DesignAlerts, 1, False)
         If CurrentJctIndex > 0 Then
             For i As Integer = 1 To JctObj(CurrentJctIndex).NumDesignAlerts
