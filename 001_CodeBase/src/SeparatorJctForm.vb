@@ -1127,7 +1127,7 @@ Partial Friend Class SeparatorJctForm
                 Case 2
                     OPT_IncludeCost_CostReportOnly.Checked = True
                 Case 3
-                    OPT_IncludeCost_CostReportOnly.Checked = True
+                    OPT_IncludeCost_All.Checked = True
             End Select
 
             'Optimization Tab!!!!!
