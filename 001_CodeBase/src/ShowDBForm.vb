@@ -34,11 +34,11 @@ Friend Class ShowDBForm
 		BTN_Select.Visible = False 'accessed under DB
 		With LBL_DBFileName
 			.Left = BTN_Select.Left
-			.Width = Me.Width - 2 * Me.Left
+			.Width = Me.ClientSize.Width - 2 * .Left
 		End With
 		With LBL_DBName
 			.Left = BTN_Select.Left
-			.Width = Me.Width - 2 * Me.Left
+			.Width = Me.ClientSize.Width - 2 * .Left
 		End With
 		' With no sections, a placeholder row is added and deselected, and every action that works
 		' on sections is disabled so nothing acts on the placeholder.
