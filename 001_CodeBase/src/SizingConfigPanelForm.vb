@@ -21,15 +21,17 @@ Public Class SizingConfigPanelForm
 	End Enum
 
 	Private Sub BTN_ButtonPanelRight_Click(sender As Object, e As EventArgs) Handles BTN_ButtonPanelRight.Click
-		' CheckNext returns the index that was checked before the move, not the new one, so the
-		' scroll offset trails by one step. For example, moving right from index 2 with
-		' ButtonInterval 20 gives a scroll value of 40.
+		' CheckNext returns the index that was checked before the move, so the new index is derived
+		' from it. For example, moving right from index 2 with ButtonInterval 20 gives a scroll
+		' value of 60.
 		Dim current As Integer = CheckNext(False)
+		current = Math.Min(current + 1, Me.PNL_SizingButtonPanel.Buttons.Count - 1)
 		Me.SCL_SizingButtons.HorizontalScroll.Value = Me.PNL_SizingButtonPanel.ButtonInterval * current
 	End Sub
 
 	Private Sub BTN_ButtonPanelLeft_Click(sender As Object, e As EventArgs) Handles BTN_ButtonPanelLeft.Click
 		Dim current As Integer = CheckNext(True)
+		current = Math.Max(current - 1, 0)
 		Me.SCL_SizingButtons.HorizontalScroll.Value = Me.PNL_SizingButtonPanel.ButtonInterval * current
 	End Sub
   Sub ReloadSelectedSizingPanel()
@@ -48,6 +50,9 @@ Public Class SizingConfigPanelForm
       ElseIf b.IsChecked Then
         b.Checked = False
       End If
+    Next
+    For i As Integer = Me.SplitContainerControl1.Panel1.Controls.Count - 1 To 0 Step -1
+      Me.SplitContainerControl1.Panel1.Controls(i).Dispose()
     Next
     Me.SplitContainerControl1.Panel1.Controls.Clear()
     ' Captions may contain line breaks. They are replaced with spaces so the group title stays on
@@ -95,7 +100,11 @@ Public Class SizingConfigPanelForm
 	End Sub
 
 	Private Sub SizingConfigPanel_Load(sender As Object, e As EventArgs) Handles Me.Load
-    Me.Icon = Icon.FromHandle(My.Resources.renvevia16_Ruler.GetHicon)
+    Dim hIcon As IntPtr = My.Resources.renvevia16_Ruler.GetHicon
+    Using tmpIcon As Icon = Icon.FromHandle(hIcon)
+      Me.Icon = CType(tmpIcon.Clone(), Icon)
+    End Using
+    DestroyIcon(hIcon)
 
     CommonControls.SetFonts(Me)
 		CommonControls.SetFormStyles(Me, 0)
@@ -191,7 +200,7 @@ Public Class SizingConfigPanelForm
       ' At the first or last button no new button is checked, and the index is still returned.
       If current <> 0 Then PNL_SizingButtonPanel.Buttons(current - 1).Properties.Checked = True
     Else
-      If current <> Me.PNL_SizingButtonPanel.Buttons.Count - 1 Then PNL_SizingButtonPanel.Buttons(current + 1).Properties.Checked = True
+      If current < Me.PNL_SizingButtonPanel.Buttons.Count - 1 Then PNL_SizingButtonPanel.Buttons(current + 1).Properties.Checked = True
     End If
     Return current
   End Function
