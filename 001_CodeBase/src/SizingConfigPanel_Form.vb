@@ -325,6 +325,7 @@ Partial Friend Class SizingConfigPanel_Form
             Else
                 grafx.DrawImage(UndefinedImage, New Point(0, 25))
             End If
+            grafx.Dispose()
             ' Button i of the sizing button panel gets the icon for step i, so the panel's button
             ' order must match the step order 0 to 6.
             PNL_SizingButtonPanel.Buttons(i).Properties.Image = tempimage
@@ -450,6 +451,7 @@ Partial Friend Class SizingConfigPanel_Form
         Dim grafx = Graphics.FromImage(tempimage)
         grafx.DrawImage(If(status, My.Resources.Sizing_16x16_Defined, My.Resources.Sizing_16x16_Undefined), New Point(0, 0))
         grafx.DrawImage(panelIcon, New Point(18, 0))
+        grafx.Dispose()
         group.SmallImage = tempimage
     End Sub
 
