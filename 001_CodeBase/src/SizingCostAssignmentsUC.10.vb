@@ -359,6 +359,7 @@ GetNewName:
                                     If CommonControls.GetGridRadioButtonState(GRD_SizeCostAssignments, RowIndex, ColumnIndex2) = CellCheckedSettings.flexChecked Then
                                         ' Item is in this column group delete it from the group.
                                         JctObj(ObjNumber).SetMaxCostGroup(optobjCostTypeEnum.optobjCostTypeInstallation, "None")
+                                        Obj = .ColData(ColumnIndex2)
                                         If COMPDATA.WkspGroups.Item(Obj).IsJctInGroup(JctObj(ObjNumber).Number) = True Then
                                             ' Remove from the group.
                                             COMPDATA.WkspGroups.Item(Obj).RemoveJct(JctObj(ObjNumber).Number, False)
@@ -368,6 +369,7 @@ GetNewName:
                                     If CommonControls.GetGridRadioButtonState(GRD_SizeCostAssignments, RowIndex, ColumnIndex3) = CellCheckedSettings.flexChecked Then
                                         ' Item is in this column group delete it from the group.
                                         JctObj(ObjNumber).SetMaxCostGroup(optobjCostTypeEnum.optobjCostTypeMaintenance, "None")
+                                        Obj = .ColData(ColumnIndex3)
                                         If COMPDATA.WkspGroups.Item(Obj).IsJctInGroup(JctObj(ObjNumber).Number) = True Then
                                             ' Remove from the group.
                                             COMPDATA.WkspGroups.Item(Obj).RemoveJct(JctObj(ObjNumber).Number, False)
