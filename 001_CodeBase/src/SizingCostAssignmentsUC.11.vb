@@ -143,6 +143,7 @@ Partial Public Class SizingCostAssignmentsUC
             End Select
 ExitPart:
         End With
+        TempForm.Dispose()
         TempForm = Nothing
         'AmbiguousSelect handled in selectspecialform
         SetButtonsSelected()
@@ -184,6 +185,7 @@ ExitPart:
         ' skipped.
         For ChildNum = 1 To ScenarioMgr.NumScenarios
             If ScenarioMgr.IsScenarioADescendantOf(ScenarioMgr.Scenario(ChildNum).FullPath, ScenarioMgr.ActiveScenario.FullPath) And ScenarioMgr.Scenario(ChildNum).DisconnectedFlag = False Then
+                FoundChildHasGroupMember = False
                 'if olddgroudindex=-1 then its the pseudo group "Ungroupped" move object from all scenario groups of the correct grouptype to 
                 'new group.
                 If OldGroupIndex = -1 Then
@@ -203,18 +205,20 @@ ExitPart:
                             End Select
                         End If
                     Next ChildGroupIndex
+                    If Not FoundChildHasGroupMember Then ChildGroupIndex = 0
 
                 Else
                     ' Child groups are matched by workspace group name and type, not by index,
-                    ' because a child's group indexes can differ from the workspace's.
+                    ' because a child's group indexes can differ from the workspace's. Index 0
+                    ' means the child has no such group (or the object was in no group).
                     ChildGroupIndex = ScenarioMgr.Scenario(ChildNum).GetScenarioGroupIndex(OldGroupName, GroupType)
                     Select Case GroupType
                         Case CGroup.grouptypeEnum.grouptypeCommonSize
-                            If ScenarioMgr.Scenario(ChildNum).ScenarioGroup(ChildGroupIndex).IsPipeInGroup(ObjTag) Then
+                            If ChildGroupIndex > 0 AndAlso ScenarioMgr.Scenario(ChildNum).ScenarioGroup(ChildGroupIndex).IsPipeInGroup(ObjTag) Then
                                 FoundChildHasGroupMember = True
                             End If
                         Case Else
-                            If ScenarioMgr.Scenario(ChildNum).ScenarioGroup(ChildGroupIndex).IsJctInGroup(ObjTag) Then
+                            If ChildGroupIndex > 0 AndAlso ScenarioMgr.Scenario(ChildNum).ScenarioGroup(ChildGroupIndex).IsJctInGroup(ObjTag) Then
                                 FoundChildHasGroupMember = True
                             End If
                     End Select
@@ -246,13 +250,17 @@ ExitPart:
                     ' destination group is looked up.
                     If NewGroupIndex > 0 Then
                         NewChildGroupIndex = ScenarioMgr.Scenario(ChildNum).GetScenarioGroupIndex(DestinationGroupName, GroupType)
-                        Select Case GroupType
-                            Case CGroup.grouptypeEnum.grouptypeCommonSize
-                                ScenarioMgr.Scenario(ChildNum).ScenarioGroup(NewChildGroupIndex).AddPipe(ObjTag)
-                            Case Else
-                                ScenarioMgr.Scenario(ChildNum).ScenarioGroup(NewChildGroupIndex).AddJct(ObjTag)
-                        End Select
-                        ScenarioMgr.Scenario(ChildNum).ScenarioGroupDataIsDirty = True
+                        ' A child without its own copy of the destination group (index 0) has no
+                        ' group to add to.
+                        If NewChildGroupIndex > 0 Then
+                            Select Case GroupType
+                                Case CGroup.grouptypeEnum.grouptypeCommonSize
+                                    ScenarioMgr.Scenario(ChildNum).ScenarioGroup(NewChildGroupIndex).AddPipe(ObjTag)
+                                Case Else
+                                    ScenarioMgr.Scenario(ChildNum).ScenarioGroup(NewChildGroupIndex).AddJct(ObjTag)
+                            End Select
+                            ScenarioMgr.Scenario(ChildNum).ScenarioGroupDataIsDirty = True
+                        End If
                     End If
                 End If
 
