@@ -313,8 +313,8 @@ Partial Class SizingCostAssignmentsUC
                         .DrawBottomBorder(1, grdcolStartGroupNames, 1, grdcolStartGroupNames + iNumGroups - 1, 1)
 
                         iStartCol = grdcolStartGroupNames - 1
-                        For icol = 1 To COMPDATA.WkspGroups.NumGroups
-                            .DrawRightBorder(2, iStartCol, 1)
+                        For icol = 1 To iNumGroups
+                            .DrawRightBorder(2, iStartCol + icol, 1)
                         Next
                     End If
 
