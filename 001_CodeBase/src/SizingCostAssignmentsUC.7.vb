@@ -482,6 +482,7 @@ Partial Public Class SizingCostAssignmentsUC
         Dim NumGroups As Int32
         Dim PipeID As Int32
         Dim OldGroupID As Int32
+        Dim ScenarioGroupIndex As Int32
 
         With GRD_SizeCostAssignments
 
@@ -512,6 +513,10 @@ Partial Public Class SizingCostAssignmentsUC
                                 OldGroupID = CInt(.ColData(Index))
                                 If GetGridRadioButtonState(GRD_SizeCostAssignments, Row, Index) = CellCheckedSettings.flexChecked And OldGroupID <> UNDEFINED_INTEGER Then
                                     COMPDATA.WkspGroups(OldGroupID).RemovePipe(PipeObj(PipeID).Number)
+                                    ScenarioGroupIndex = COMPDATA.ScenarioMgr.ActiveScenario.GetScenarioGroupIndex(COMPDATA.WkspGroups(OldGroupID).GroupName, COMPDATA.WkspGroups(OldGroupID).GroupType)
+                                    If ScenarioGroupIndex > 0 Then
+                                        COMPDATA.ScenarioMgr.ActiveScenario.ScenarioGroup(ScenarioGroupIndex).RemovePipe(PipeObj(PipeID).Number)
+                                    End If
                                     Exit For
                                 Else
                                     OldGroupID = UNDEFINED_INTEGER 'reset it for next object (subsequent rows)
@@ -528,6 +533,10 @@ Partial Public Class SizingCostAssignmentsUC
 
                             If NewGroupIndex <> UNDEFINED_INTEGER Then
                                 COMPDATA.WkspGroups(NewGroupIndex).AddPipe(PipeObj(PipeID).Number)
+                                ScenarioGroupIndex = COMPDATA.ScenarioMgr.ActiveScenario.GetScenarioGroupIndex(COMPDATA.WkspGroups(NewGroupIndex).GroupName, COMPDATA.WkspGroups(NewGroupIndex).GroupType)
+                                If ScenarioGroupIndex > 0 Then
+                                    COMPDATA.ScenarioMgr.ActiveScenario.ScenarioGroup(ScenarioGroupIndex).AddPipe(PipeObj(PipeID).Number)
+                                End If
                             End If
 
                             'now reset the link sizing in the objectives
