@@ -236,11 +236,13 @@ Partial Public Class SizingCostAssignmentsUC
 
                 Result = NameFrm.ShowDialog()
                 If Result <> Windows.Forms.DialogResult.OK Then
+                    NameFrm.Dispose()
                     AddNewGroup = False
                     Exit Function
                 End If
                 NewGroupName = Trim(NameFrm.TXT_Name.Text)
             End With
+            NameFrm.Dispose()
 
             System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
 
@@ -306,8 +308,8 @@ Partial Public Class SizingCostAssignmentsUC
 
     Private Sub SetupEditGroupingMenus()
 
-        ' This counts common size groups, and the pump and CV branches below use the same count to
-        ' enable Delete and Rename.
+        ' This counts common size groups. The pump and CV branch below counts its own material
+        ' groups to enable Delete and Rename.
         Dim GroupCount As Integer = GetNumCommonSizeGroups(CGroup.grouptypeEnum.grouptypeCommonSize)
 
         Select Case ActiveSizeCostObjType
@@ -336,6 +338,7 @@ Partial Public Class SizingCostAssignmentsUC
                 mNewGroup.Text = "New Maximum Cost Group..."
                 mDeleteGroup.Text = "Delete Maximum Cost Group"
                 mRenameGroup.Text = "Rename Maximum Cost Group"
+                GroupCount = GetNumCommonSizeGroups(If(ActiveSizeCostObjType = sizecostTypeEnum.sizecostPumps, CGroup.grouptypeEnum.grouptypeMaxCostPumpMaterial, CGroup.grouptypeEnum.grouptypeMaxCostCVMaterial))
                 mAddSelectedtoGroup.Visible = False
                 If GroupCount > 0 Then
                     mDeleteGroup.Enabled = True
@@ -605,6 +608,7 @@ Partial Public Class SizingCostAssignmentsUC
         Select Case ActiveSizeCostObjType
             Case sizecostTypeEnum.sizecostPipes
                 mAutoAlwaysInclude.Text = "Move Selected to: Auto Size - Always Include"
+                mAutoSizeChanges.Visible = True
                 mAutoSizeChanges.Text = "Move Selected to: Auto Size - Include if Size Changes"
                 mDoNotSizeInclude.Text = "Move Selected to: Do Not Size - Include"
                 mDoNotSizeNotInclude.Text = "Move Selected to: Do Not Size - Do Not Include"

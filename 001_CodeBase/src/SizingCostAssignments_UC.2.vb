@@ -655,6 +655,7 @@ Partial Class SizingCostAssignments_UC
                 mNewGroup.Text = "New Maximum Cost Group..."
                 mDeleteGroup.Text = "Delete Maximum Cost Group"
                 mRenameGroup.Text = "Rename Maximum Cost Group"
+                NumGroups = GetNumCommonSizeGroups(If(ActiveSizeCostObjType = sizecostTypeEnum.sizecostPumps, CGroup.grouptypeEnum.grouptypeMaxCostPumpMaterial, CGroup.grouptypeEnum.grouptypeMaxCostCVMaterial))
                 mAddSelectedtoGroup.Visible = False
                 If NumGroups > 0 Then
                     mDeleteGroup.Enabled = True
