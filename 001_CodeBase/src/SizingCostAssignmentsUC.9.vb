@@ -83,7 +83,7 @@ Partial Public Class SizingCostAssignmentsUC
                                     PipeObj(idx).OptimizeFlag = optlevelEnum.optlevelCostExclude
                                     ShowRowCostImages(sizecostTypeEnum.sizecostPipes, idx, Row)
                                 Case sizecostTypeEnum.sizecostJcts
-                                    JctObj(idx).SpecificJunctionType.OptimizeFlag = optlevelEnum.optlevelCostInObjective
+                                    JctObj(idx).SpecificJunctionType.OptimizeFlag = optlevelEnum.optlevelCostExclude
                                     ShowRowCostImages(sizecostTypeEnum.sizecostJcts, idx, Row)
                             End Select
                             .Refresh()
@@ -370,8 +370,8 @@ again:  With nf
                             JctObj(Jct).SetMaxCostGroup(optobjCostTypeEnum.optobjCostTypeInstallation, "None")
 
                             'Do they have the object selected?
-                            If WkspGroups.Item(GroupColStart).IsJctInGroup(JctObj(Jct).Number) Then
-                                WkspGroups.Item(GroupColStart).RemoveJct(JctObj(Jct).Number, False)
+                            If WkspGroups.Item(CInt(.get_ColData(Col))).IsJctInGroup(JctObj(Jct).Number) Then
+                                WkspGroups.Item(CInt(.get_ColData(Col))).RemoveJct(JctObj(Jct).Number, False)
                             End If
 
                         End If
@@ -384,8 +384,8 @@ again:  With nf
                             JctObj(Jct).SetMaxCostGroup(optobjCostTypeEnum.optobjCostTypeMaintenance, "None")
 
                             'Do they have the object selected?
-                            If WkspGroups.Item(GroupColStart).IsJctInGroup(JctObj(Jct).Number) Then
-                                WkspGroups.Item(GroupColStart).RemoveJct(JctObj(Jct).Number, False)
+                            If WkspGroups.Item(CInt(.get_ColData(Col))).IsJctInGroup(JctObj(Jct).Number) Then
+                                WkspGroups.Item(CInt(.get_ColData(Col))).RemoveJct(JctObj(Jct).Number, False)
                             End If
 
                         End If
