@@ -115,8 +115,8 @@ Partial Class SizingCostAssignments_UC
                         End If
                     End If
 
-                    ' A repeated group sort reverses the order; other clicks start ascending.
-                    If (sortType = sortTypeEnum.sortTypeSingleGroup And previousSortColumn = SortColumn And previousSortType = sortType) Or (sortType <> sortTypeEnum.sortTypeNumber And sortType = previousSortType) Then
+                    ' A repeated sort reverses the order; other clicks start ascending.
+                    If (sortType = sortTypeEnum.sortTypeSingleGroup And previousSortColumn = SortColumn And previousSortType = sortType) Or (sortType <> sortTypeEnum.sortTypeSingleGroup And sortType = previousSortType) Then
                         SortAscending = Not SortAscending
                     Else
                         SortAscending = True
