@@ -144,11 +144,13 @@ Partial Friend Class SizingCostAssignments_UC
 
                 DR = TextboxForm.ShowDialog
                 If DR <> Windows.Forms.DialogResult.OK Then
+                    TextboxForm.Dispose()
                     Return False
                 End If
 
                 NewGroupName = .TXT_Name.Text.Trim
             End With
+            TextboxForm.Dispose()
 
             Cursor.Current = Cursors.WaitCursor
             AddResult = WkspGroups.AddGroup(NewGroupName, GroupType, True)
@@ -407,6 +409,7 @@ Partial Friend Class SizingCostAssignments_UC
                 ' columns 5, 6 and 7 are checked, and column 5 maps to -1.
                 If SelCol >= grdcolMaterialStart And SelCol <= grdcolMaterialStart + NumComSizeMat Then
                     'find currently selected CSG
+                    NewSelectedMaterialMCG = -1
                     For i = grdcolMaterialStart To grdcolMaterialStart + NumComSizeMat
                         RadCtrl = GetGridRadioButtonState(GRD_SizeCostAssignments, SelRow, i)
                         If RadCtrl = C1.Win.C1FlexGrid.Classic.CellCheckedSettings.flexChecked Then
