@@ -270,8 +270,8 @@ ExitPart:
     End Sub
 
     Private Sub FRM_ButtonHolder_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles FRM_ButtonHolder.Paint
-        'Fill a black line along the clip rectangle left. Width is passed in here in pixels. 
-        e.Graphics.FillRectangle(Brushes.Black, e.Graphics.ClipBounds.Left, e.Graphics.ClipBounds.Top, 3, e.Graphics.ClipBounds.Height)
+        'Fill a black line along the control's left edge, over the rows being repainted. Width is passed in here in pixels. 
+        e.Graphics.FillRectangle(Brushes.Black, 0, e.Graphics.ClipBounds.Top, 3, e.Graphics.ClipBounds.Height)
 
     End Sub
 

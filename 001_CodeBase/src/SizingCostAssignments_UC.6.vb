@@ -68,6 +68,7 @@ Partial Friend Class SizingCostAssignments_UC
         ' cursor only covers filling the dialog's list.
         Windows.Forms.Cursor.Current = Cursors.WaitCursor
         SelectSpecialForm = New SelectSpecial_Form(False)
+        Try
         With SelectSpecialForm
             Select Case ActiveSizeCostObjType
                 Case sizecostTypeEnum.sizecostPipes
@@ -139,6 +140,9 @@ Partial Friend Class SizingCostAssignments_UC
                     Call UpdateSelectionCount()
             End Select
         End With
+        Finally
+            SelectSpecialForm.Dispose()
+        End Try
 
         SetButtonsSelected()
     End Sub
@@ -156,8 +160,8 @@ Partial Friend Class SizingCostAssignments_UC
     End Sub
 
     Private Sub FRM_ButtonHolder_Paint(sender As System.Object, e As System.Windows.Forms.PaintEventArgs)
-        ' Draws a 3-pixel-wide black bar at the left edge of the area being repainted.
-        e.Graphics.FillRectangle(Brushes.Black, e.Graphics.ClipBounds.Left, e.Graphics.ClipBounds.Top, 3.0F, e.Graphics.ClipBounds.Height)
+        ' Draws a 3-pixel-wide black bar at the left edge of the control, over the rows being repainted.
+        e.Graphics.FillRectangle(Brushes.Black, 0.0F, e.Graphics.ClipBounds.Top, 3.0F, e.Graphics.ClipBounds.Height)
     End Sub
 
     Private Sub CHK_Lock_CheckedChanged(sender As System.Object, e As System.EventArgs)
