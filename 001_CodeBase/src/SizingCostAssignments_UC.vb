@@ -173,7 +173,7 @@ Partial Friend Class SizingCostAssignments_UC
                     End If
                 Case sizecostTypeEnum.sizecostPumps, sizecostTypeEnum.sizecostCVs
                     .MergeRow(0) = True
-                    BSHDummy = CType(GRD_SizeCostAssignments, C1.Win.C1FlexGrid.C1FlexGridBase).GetCellRange(0, grdcolMaterialStart, 0, grdcolMaintenanceStart + NumMaterialGroups)
+                    BSHDummy = CType(GRD_SizeCostAssignments, C1.Win.C1FlexGrid.C1FlexGridBase).GetCellRange(0, grdcolMaterialStart, 0, grdcolMaintenanceStart + NumMaintenanceGroups)
                     BSHDummy.Data = "Maximum Cost Groups"
 
 
@@ -480,9 +480,11 @@ Partial Friend Class SizingCostAssignments_UC
                 Else
                     Dim TmpSortedList(MaxJctIndex) As Integer
                     FillJctArray(ObjSelectEnum.ObjSelectAll, TmpSortedList, TempInt, True, -1, JunctionTypeEnum.PUMP)
-                    For i As Integer = TmpSortedList.Length - 1 To 1 Step -1
-                        ' Same back-to-front copy as for pipes, over the full MaxJctIndex range.
-                        SortedList(TmpSortedList.Length - i) = TmpSortedList(i)
+                    Dim NumPumps As Integer = Array.IndexOf(TmpSortedList, 0, 1) - 1
+                    If NumPumps < 0 Then NumPumps = TmpSortedList.Length - 1
+                    For i As Integer = NumPumps To 1 Step -1
+                        ' Same back-to-front copy as for pipes, over the filled entries only.
+                        SortedList(NumPumps + 1 - i) = TmpSortedList(i)
                     Next
                 End If
             Case sizecostTypeEnum.sizecostCVs
@@ -491,8 +493,10 @@ Partial Friend Class SizingCostAssignments_UC
                 Else
                     Dim TmpSortedList(MaxJctIndex) As Integer
                     FillJctArray(ObjSelectEnum.ObjSelectAll, TmpSortedList, TempInt, True, -1, JunctionTypeEnum.CONTROL_VALVE)
-                    For i As Integer = TmpSortedList.Length - 1 To 1 Step -1
-                        SortedList(TmpSortedList.Length - i) = TmpSortedList(i)
+                    Dim NumCVs As Integer = Array.IndexOf(TmpSortedList, 0, 1) - 1
+                    If NumCVs < 0 Then NumCVs = TmpSortedList.Length - 1
+                    For i As Integer = NumCVs To 1 Step -1
+                        SortedList(NumCVs + 1 - i) = TmpSortedList(i)
                     Next
                 End If
             Case sizecostTypeEnum.sizecostJcts
