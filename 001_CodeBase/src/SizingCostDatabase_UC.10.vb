@@ -51,6 +51,7 @@ Partial Class SizingCostDatabase_UC
         Dim ECDB As New DBCreate_EnergyCost_Form
         ' ShowDialog is modal, so the grids are rebuilt only after the form closes.
         ECDB.ShowDialog(Me)
+        ECDB.Dispose()
         FlashTicks = 0
         TIM_Flash.Start()
         Setup_Grids(selectedTab)
@@ -151,7 +152,9 @@ Partial Class SizingCostDatabase_UC
     Private Sub timer_tick()             'handles the fading of the LockMouseIcon
         ' "/" is floating-point, so alpha = delay / max * 255, floored. With delay 10 and max 20
         ' that gives 127.
+        Dim oldImage As System.Drawing.Image = PIC_LockMouseIcon.Image
         PIC_LockMouseIcon.Image = GetTranslucentImageFromBitmap(My.Resources.Sizing_16x16_Locked, CInt(Math.Floor(LockShowDelay / LockDelayMax * 255)))
+        If oldImage IsNot Nothing Then oldImage.Dispose()
         ' The decrement comes after drawing, so the last frame drawn is at delay 1. At 0 the icon
         ' is hidden instead of drawn at zero alpha.
         LockShowDelay -= 1
