@@ -274,6 +274,7 @@ Partial Class SizingCostDatabase_UC
                             If CSng(.TextMatrix(row, col)) < CSng(.TextMatrix(row, 9)) Then
                                 ShowMessage("End interval cannot be before start interval", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing)
                                 GRD_DBModify.StartEditing(row, col)
+                                Return False
                             End If
                         End If
                     Case dbObjectTypeEnum.dbPumps
@@ -282,6 +283,7 @@ Partial Class SizingCostDatabase_UC
                             If CSng(.TextMatrix(row, col)) < CSng(.TextMatrix(row, 8)) Then
                                 ShowMessage("End interval cannot be before start interval", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing)
                                 GRD_DBModify.StartEditing(row, col)
+                                Return False
                             End If
                         End If
                     Case dbObjectTypeEnum.dbCVs, dbObjectTypeEnum.dbJcts
@@ -290,6 +292,7 @@ Partial Class SizingCostDatabase_UC
                             If CSng(.TextMatrix(row, col)) < CSng(.TextMatrix(row, 7)) Then
                                 ShowMessage("End interval cannot be before start interval", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1, Nothing)
                                 GRD_DBModify.StartEditing(row, col)
+                                Return False
                             End If
                         End If
                 End Select
