@@ -15,7 +15,7 @@ Partial Friend Class SizingCostDatabase_UC
 	Inherits System.Windows.Forms.UserControl
 
     ''' <summary>
-    ''' Cell under the mouse. BeforeEdit and Click read these instead of the event's row and column.
+    ''' Cell under the mouse. Click reads these instead of the grid's current cell.
     ''' </summary>
     Private mouseCol As Integer
     Private mouseRow As Integer
@@ -57,16 +57,16 @@ Partial Friend Class SizingCostDatabase_UC
             Dim groupRow As Integer
             Dim Row As Integer
 
-            ' Uses mouseRow rather than e.Row. A group header whose next row is the no-pipes
+            ' Uses the edited row, e.Row. A group header whose next row is the no-pipes
             ' marker is an empty group, so nothing in it can be edited.
-            If (GRD_DBModify.RowData(mouseRow) = dbGRDModifyPipeRowTypeEnum.rowCostGroup) Then
-                If (GRD_DBModify.RowData(mouseRow + 1) = dbGRDModifyPipeRowTypeEnum.rowNoPipesInGroup) Then
+            If (GRD_DBModify.RowData(e.Row) = dbGRDModifyPipeRowTypeEnum.rowCostGroup) Then
+                If (GRD_DBModify.RowData(e.Row + 1) = dbGRDModifyPipeRowTypeEnum.rowNoPipesInGroup) Then
                     e.Cancel = True
                     Exit Sub
                 End If
             End If
 
-            If (GRD_DBModify.RowData(mouseRow) = dbGRDModifyPipeRowTypeEnum.rowNoPipesInGroup) Then
+            If (GRD_DBModify.RowData(e.Row) = dbGRDModifyPipeRowTypeEnum.rowNoPipesInGroup) Then
                 e.Cancel = True
                 Exit Sub
             End If
@@ -396,7 +396,7 @@ Partial Friend Class SizingCostDatabase_UC
 
             'if the mouse click occured in any of the "Selected Column" radio buttons (meaning to say the objects were assigned to specific/selected databases
             'then make sure the 'ALL class buttons are UNclicked
-        ElseIf mouseCol = GetAssignGridObjectColFromGeneralCol(GetAssignGridObjectColFromGeneralCol(dbGRDAssignGeneralColEnum.colSelectedCDBs)) Then
+        ElseIf mouseCol = GetAssignGridObjectColFromGeneralCol(dbGRDAssignGeneralColEnum.colSelectedCDBs) Then
             'change the radio to checked and make sure that none of the 'ALL class column radio buttons are selected.
             SetAssignmentRadioButtonCheckedByCell(GetAssignGridObjectColFromGeneralCol(dbGRDAssignGeneralColEnum.colSelectedCDBs), mouseRow)
             SetAssignmentRadioButtonUncheckedByCell(GetAssignGridObjectColFromGeneralCol(dbGRDAssignGeneralColEnum.colAllCDBs), mouseRow)
