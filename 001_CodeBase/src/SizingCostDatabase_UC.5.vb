@@ -78,11 +78,13 @@ Partial Friend Class SizingCostDatabase_UC
         Else
             With GRD_DBAssignments
                 For i = 2 To .Rows - 1
-                    ' The energy "all" radio sits after the cost columns, at column 2 plus the
-                    ' cost DB count, on every tab.
-                    If Not (GetGridRadioButtonState(GRD_DBAssignments, i, 2 + CostDBs.Count) = CellCheckedSettings.flexChecked) Then
-                        Return False
-                    End If
+                    ' Energy databases have no "all" radio: a row uses them all when every energy
+                    ' checkbox, in the columns after the cost checkboxes, is checked.
+                    For j = 3 + CostDBs.Count + 1 To 3 + CostDBs.Count + EnergyDBs.Count
+                        If Not (.GetCellCheck(i, j) = CheckEnum.Checked) Then
+                            Return False
+                        End If
+                    Next
                 Next
             End With
         End If
