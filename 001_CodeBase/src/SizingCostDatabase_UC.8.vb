@@ -588,6 +588,7 @@ Partial Class SizingCostDatabase_UC
         ' The dialog returns its choice as the text of LBL_Grid, with "cancel" meaning no change.
         ' Option Compare Text makes "Cancel" match too.
         MultiplierUnits = changeDBMultipliersUnitsForm.LBL_Grid.Text
+        changeDBMultipliersUnitsForm.Dispose()
         ' ReflectUnitChange runs only for a real change, not when the same units are picked again
         ' or the dialog is cancelled.
         If oldUnits <> MultiplierUnits And MultiplierUnits <> "cancel" Then
@@ -602,12 +603,14 @@ Partial Class SizingCostDatabase_UC
         Dim oldUnits As New Object
         oldUnits = ServiceDurationUnits
         Dim changeDBServiceDurationUnitsForm As New ChangeUnits_Form 'keep all these parameters the same for new forms
-        changeDBServiceDurationUnitsForm.Location = BTN_DurationUnits.Location
+        changeDBServiceDurationUnitsForm.StartPosition = FormStartPosition.Manual
+        changeDBServiceDurationUnitsForm.Location = BTN_DurationUnits.PointToScreen(New System.Drawing.Point(0, 0))
         changeDBServiceDurationUnitsForm.FormUsage = 1
         changeDBServiceDurationUnitsForm.ObjType = 0
         changeDBServiceDurationUnitsForm.ShowDialog()
         ' Same result handling as the multiplier units: "cancel" is undone after the check below.
         ServiceDurationUnits = changeDBServiceDurationUnitsForm.LBL_Grid.Text
+        changeDBServiceDurationUnitsForm.Dispose()
         If oldUnits <> ServiceDurationUnits And ServiceDurationUnits <> "cancel" Then
             ReflectUnitChange(unitChangeType.unitChangeDuration)
         End If
