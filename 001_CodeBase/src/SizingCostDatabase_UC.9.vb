@@ -204,6 +204,8 @@ Partial Friend Class SizingCostDatabase_UC
                         Next
 
                         For Each index In dependentDesignCaseObjectIndices
+                            'Clear all checkboxes
+                            GlobalDeclarations.PipeObj(index).ClearAllCostDBs()
                             For Each DB In CostDBs
                                 'Check the CBD All box
                                 GlobalDeclarations.PipeObj(index).AddCostDB(DB)
