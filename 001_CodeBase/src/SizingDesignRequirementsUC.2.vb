@@ -250,12 +250,21 @@ Partial Public Class SizingDesignRequirementsUC
 
             ' CALL READ SUBROUTINE
             With Optimization.PipeConstraints
-               ' Only PipeConstraints reads from the file, starting at the position NEWFindHeading
-               ' returned for the heading.
-               .ReadConstraintSetsFromFile(FileNum, StartPos)
+               ' Only PipeConstraints reads from the file, from the line after the heading.
+               ' StartPos is an error flag (0 = heading found), which the read sets again.
+               ReadConstraintSetsClosingOnError(FileNum, StartPos)
             End With
             NewFileClose(FileNum, Nothing, Nothing, Nothing, Nothing)
 
+    End Sub
+
+    Private Sub ReadConstraintSetsClosingOnError(ByVal FileNum As Integer, ByVal StartPos As Int32)
+        Try
+            Optimization.PipeConstraints.ReadConstraintSetsFromFile(FileNum, StartPos)
+        Catch ex As Exception When Not EXE_Mode
+            NewFileClose(FileNum, Nothing, Nothing, Nothing, Nothing)
+            Throw
+        End Try
     End Sub
 
 End Class
