@@ -50,6 +50,9 @@ Partial Public Class SizingDesignRequirementsUC
         End With
 
 
+        DesignReqIndex = CurrentDesignReqIndex
+        ConstraintNameExist = PipeConstraints.ConstraintSet(DesignReqIndex).SetName
+
         ' rename constraint in Constraint Manager
         PipeConstraints.ConstraintSet(DesignReqIndex).SetName = ConstraintName
 
@@ -76,8 +79,9 @@ ERROR_HANDLER:
     ''' section tag and a count line.
     ''' </summary>
     Private Sub SaveConstraintSet(ByVal Index As Integer)
-        ' With Resume Next, errors do not stop the save. Err.Number is checked once, after the
-        ' dialog, so a dialog failure is reported before any file is opened.
+        ' With Resume Next, errors do not stop the save. Err.Number is checked after the
+        ' dialog, so a dialog failure is reported before any file is opened, and again after the
+        ' file is closed.
         On Error Resume Next
 
         ' Must do an update here in case current constraint values in grid are not registered
@@ -136,6 +140,7 @@ ERROR_HANDLER:
         End If
 
         ' FreeFile gives a file number not in use, and FileClose at the end releases it.
+        Err.Clear()
         FileNumber = FreeFile()
 
         ' OpenMode.Output creates the file or empties an existing one. Any overwrite confirmation
@@ -156,6 +161,10 @@ ERROR_HANDLER:
             PipeConstraints.WriteConstraintSet(ConstraintSetIndexFrom, FileNumber, ConstraintSetIndexTo)
         Next ConstraintSetIndexFrom
         FileClose(FileNumber)
+        If Err.Number <> 0 Then
+            Beep()
+            MsgBox("The following error occurred while saving data:" & vbNewLine & vbNewLine & Space(6) & Err.Description, MsgBoxStyle.Exclamation, AFTAppName)
+        End If
 
     End Sub
 
