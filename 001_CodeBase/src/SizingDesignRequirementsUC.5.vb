@@ -456,6 +456,7 @@ Partial Public Class SizingDesignRequirementsUC
                         CMB_DesignReqEditor.DropDownWidth = ComboBoxWidth
                     End If
                 Next
+                MyGraphics.Dispose()
             End If
         End If
         System.Windows.Forms.Cursor.Current = OldCursor
