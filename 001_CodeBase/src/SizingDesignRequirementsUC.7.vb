@@ -137,6 +137,7 @@ Partial Public Class SizingDesignRequirementsUC
 
                             'store the first row position for the section
                             SectionFirstRow(SectionCount) = SelectedRow
+                            SectionLastRow(SectionCount) = SelectedRow
 
                             'test if any checkboxes in this section are selected
                             If Not LastSectionHasSelection Then
@@ -669,12 +670,12 @@ Partial Public Class SizingDesignRequirementsUC
     End Sub
 
     ''' <summary>
-    ''' Every key is marked as handled, not only Enter.
+    ''' Only Enter is marked as handled.
     ''' </summary>
     Private Sub CMB_DesignReqEditor_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles CMB_DesignReqEditor.KeyDown
 
         'disable the enter behavior
-        e.Handled = True
+        If e.KeyCode = System.Windows.Forms.Keys.Enter Then e.Handled = True
 
     End Sub
 
