@@ -466,12 +466,14 @@ EventExitSub:
 				End If
 			End With
 			
+			ShowDialog.Dispose()
 			Exit Sub
 		End If
 		
 		'After clicking ok transfer data
 		'from the form to the junction data type.
         ShowDialog.XferJctDataFromForm(Me)
+        ShowDialog.Dispose()
 		
 		'After transfer display new constant values
         LossControlArrangement((Me), 1)
