@@ -175,7 +175,7 @@ Partial Friend Class ScreenForm
             If UnitsExist(.RestrictedAreaUnits) Then
                 'UPGRADE_WARNING: Couldn't resolve default property of object Change_ComboBox_ListIndex(). Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
                 Success = Change_ComboBox_ListIndex(CMB_RestrictedAreaUnits, .RestrictedAreaUnits, False, False, False)
-                TXT_RestrictedArea.Text = ToSTR(.RestrictedArea)
+                If Success Then TXT_RestrictedArea.Text = ToSTR(.RestrictedArea)
             End If
 
             'Optimization constraints
