@@ -57,6 +57,37 @@ Public Class DatabaseImportTests
         Assert.Equal({True, True, True, True}, Opened)
     End Sub
 
+    ' Database, Insulation: a user insulation whose thermal resistance is the polynomial
+    ' 1 + 2T + 3T^2 + 4T^3 + 5T^4, graphed from its window: the graph shows each constant, a: 1 to
+    ' e: 5.
+    <Fact>
+    Public Sub InsulationGraphShowsEachPolynomialConstant()
+        Dim Wrap As New CInsulation
+        Wrap.Name = "Test Wrap"
+        Wrap.TemperatureUnits = "deg. F"
+        Wrap.MinTemp = 0
+        Wrap.MaxTemp = 100
+        For i As Integer = 0 To 4
+            Wrap(1, i) = i + 1
+        Next
+        AddCustomInsulation(Wrap)
+        Dim Constants As String() = Nothing
+        Dialogs.Answer(Of InsulationEditListForm)(
+            Sub(frm)
+                frm.LST_Insulation.SelectedIndex = 0
+                frm.BTN_Graph.PerformClick()
+                frm.BTN_Close.PerformClick()
+            End Sub)
+        Dialogs.Answer(Of QuickGraphForm)(
+            Sub(Graph)
+                Constants = {Graph.LBL_Text_3.Text, Graph.LBL_Text_4.Text, Graph.LBL_Text_5.Text, Graph.LBL_Text_6.Text, Graph.LBL_Text_7.Text}
+                Graph.BTN_Close.PerformClick()
+            End Sub)
+        FORMMDI.MNU_DatabaseInsulation()
+        Assert.Empty(Dialogs.Messages)
+        Assert.Equal({"a: 1", "b: 2", "c: 3", "d: 4", "e: 5"}, Constants)
+    End Sub
+
     ' Database, Component, Edit Data: junction 1 saved as "Supply" at 18.3 psia, edited to 19.6,
     ' asks to update the database (Yes) and the scenario's junctions (No); a new junction picking
     ' "Supply" then gets 19.6 psia.
