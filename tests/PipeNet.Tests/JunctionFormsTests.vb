@@ -536,6 +536,36 @@ Public Class JunctionFormsTests
         Assert.Equal(29.3075, CDbl(K), 2)
     End Sub
 
+    ' A round-edged orifice of r/D 0.1, 0.002 ft2 between pipes of 0.1 ft ID (area ratio 0.254648
+    ' up- and downstream): by hand zeta = 0.03 + 0.47 x 10^-0.77 = 0.109817 and
+    ' K = ((1 - f) + zeta^0.5 (1 - f)^0.375)^2 / f^2 = 16.7489 (16.7485 on the window's 0.25465).
+    <Fact>
+    Public Sub RoundEdgedOrificeKFromItsRadiusRatio()
+        BuildTwoPressureModel()
+        Dim J As Integer = AddJunctionBetween(JunctionTypeEnum.ORIFICE)
+        For Each Tag As Integer In {2, 3}
+            PipeObj(PipeIndexFromTag(Tag)).IDUnits = "feet"
+            PipeObj(PipeIndexFromTag(Tag)).ID = 0.1
+        Next
+        With JctObj(J).JOrifice
+            .FlowAreaType = 0
+            .FlowArea = 0.002
+            .FlowAreaUnits = "feet2"
+        End With
+        Dim K As String = Nothing
+        Dialogs.Answer(Of OrificeForm)(Sub(f)
+                                           f.OPT_OrificeType_Round.Checked = True
+                                           f.OPT_Loss_KConstant.Checked = True
+                                           f.TXT_R_D.Text = "0.1"
+                                           GetType(Control).GetMethod("OnLeave", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.TXT_R_D, {EventArgs.Empty})
+                                           K = f.TXT_Loss.Text
+                                           f.BTN_Cancel.PerformClick()
+                                       End Sub)
+        OpenJunctionWindow(J)
+        Assert.Empty(Dialogs.Messages)
+        Assert.Equal(16.7489, CDbl(K), 2)
+    End Sub
+
     ' A sharp orifice of 1 in diameter between pipes of 2 in ID (area ratio 0.25), its flow area
     ' given as a diameter, with the base area type set to the user area: the user area takes the
     ' orifice's area, pi/4 (1/12 ft)^2 = 0.005454154 ft2, and K on it is by hand
