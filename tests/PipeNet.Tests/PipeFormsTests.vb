@@ -320,6 +320,20 @@ Public Class PipeFormsTests
         Assert.Equal("1.50", TotalK)
     End Sub
 
+    ' Equivalent lengths from the English table: one swing check valve in a 1.5 in. schedule 40
+    ' pipe (ID 1.61 in., Hazen-Williams C 120) is 9 ft, as the metric table's 2.7 m.
+    <Fact>
+    Public Sub SwingCheckValveEquivalentLengthInA1HalfInchPipe()
+        BuildTwoPressureModel()
+        SystemData.AltLossFactorMethod = alternateLossMethodEnum.alternateLossMethodEquivLength_English
+        With PipeObj(1)
+            .IDUnits = "inches"
+            .ID = 1.61
+            .PipeEquivLengthTableQuantities(7) = 1
+            Assert.Equal(9.0!, .Update_Pipe_EquivLength_Total())
+        End With
+    End Sub
+
     ' A pipe exit (K 1.0) and two couplings picked: the couplings, flange-category items, add no K
     ' (total 1.00, in the window and for the solver) and are kept with the pipe's fittings on OK
     ' (the category was left out of the loss data string).
