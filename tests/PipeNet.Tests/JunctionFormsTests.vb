@@ -1013,4 +1013,34 @@ Public Class JunctionFormsTests
         Assert.Equal(2, WorkspacePref.GridLineStyle)
     End Sub
 
+    ' Automated sizing in use, an orifice's loss multipliers: diameter 2 with a CdA multiplier of
+    ' 1.2 and no loss multiplier, OK'd, reopened and OK'd again, keeps the 1.2 (it was shown blank
+    ' and saved as blank).
+    <Fact>
+    Public Sub OrificeWindowKeepsACdAMultiplierWithoutALossMultiplier()
+        BuildTwoPressureModel()
+        FORMMDI.APS_ANS_SizingMode = aps_ans_sizingmodeEnum.aps_ans_sizingmodeNetwork
+        Dim Api As New AFTAPI.AFTAPIService
+        Assert.Equal("", Api.AFTAPIAddJctByCoords(JunctionTypeEnum.ORIFICE, 3, 700, 100))
+        Dim J As Integer = JctIndexFromTag(3)
+        Dim Shown As String = Nothing
+        Dialogs.Answer(Of OrificeForm)(Sub(f)
+                                           f.OPT_OrificeType_User.Checked = True
+                                           f.OPT_Loss_KConstant.Checked = True
+                                           f.TXT_Loss.Text = "2.5"
+                                           f.GRD_LossMultiplier.TextMatrix(1, 1) = "2"
+                                           f.GRD_LossMultiplier.TextMatrix(1, 4) = "1.2"
+                                           f.BTN_OK.PerformClick()
+                                       End Sub)
+        OpenJunctionWindow(J)
+        Dialogs.Answer(Of OrificeForm)(Sub(f)
+                                           Shown = f.GRD_LossMultiplier.TextMatrix(1, 4)
+                                           f.BTN_OK.PerformClick()
+                                       End Sub)
+        OpenJunctionWindow(J)
+        Assert.Empty(Dialogs.Messages)
+        Assert.Equal("1.2", Shown)
+        Assert.Equal(1.2!, JctObj(J).JOrifice.LossMultipliers.YValue(1, 3))
+    End Sub
+
 End Class
