@@ -543,4 +543,27 @@ Public Class PipeFormsTests
         Assert.Equal(16.043!, SystemData.ProjectFluid(1).MolecularWeight)
     End Sub
 
+    ' A helical pipe on a 6 in. coil with a 2 in. tube: the tube diameter's units changed to feet
+    ' show the same tube, 0.16667 ft, with no message (the 2 was read as 2 ft against the coil,
+    ' refused and cleared).
+    <Fact>
+    Public Sub CoilTubeDiameterFollowsItsUnitsChange()
+        BuildTwoPressureModel(20, 68, 100, 0.1)
+        Dim Shown As String = Nothing
+        Dialogs.Answer(Of PipeForm)(Sub(f)
+                                        f.CMB_Geometry.SelectedIndex = f.CMB_Geometry.AFTListGetIndex(PipeGeomEnum.pipeGeomHelical)
+                                        Change_ComboBox_ListIndex(f.CMB_NonCylinder1Units, "inches", False, False, False)
+                                        f.TXT_NonCylinder1.Text = "6"
+                                        Change_ComboBox_ListIndex(f.CMB_InnerDiameterUnits, "inches", False, False, False)
+                                        f.TXT_InnerDiameter.Text = "2"
+                                        Change_ComboBox_ListIndex(f.CMB_InnerDiameterUnits, "feet", False, False, False)
+                                        Shown = f.TXT_InnerDiameter.Text
+                                        f.BTN_Cancel.PerformClick()
+                                    End Sub)
+        FORMWorkspace.WorkspacePipeIndex = 1
+        OpenSpecWindow()
+        Assert.Empty(Dialogs.Messages)
+        Assert.InRange(CSng(Shown), 0.16666!, 0.16668!)
+    End Sub
+
 End Class
