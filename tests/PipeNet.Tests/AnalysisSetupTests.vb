@@ -1009,4 +1009,24 @@ Public Class AnalysisSetupTests
         frm.GRD_MaterialCosts.FinishEditing(True)
     End Sub
 
+    ' Tools, Options, Preferred Units: Metric chosen over the U.S. units shows the metric ones in
+    ' the grid (Area meters2, Density kg/m3) that it sets (the grid kept feet2 and lbm/ft3).
+    <Fact>
+    Public Sub PreferredUnitsGridShowsTheUnitsOfTheChosenSystem()
+        Dim Shown As String = Nothing
+        Dialogs.Answer(Of UserOptionsForm)(
+            Sub(f)
+                f.TVW_Options.SelectedNode = f.TVW_Options.Nodes.Find("UnitsSystemKey", True)(0)
+                Dim U As OptionsUnitSystem = f.PNL_UserOptionControlFrame.Controls.OfType(Of OptionsUnitSystem)().First()
+                U.OPT_UnitSystem_US.Checked = True
+                U.OPT_UnitSystem_Metric.Checked = True
+                With U.GRD_PreferredUnits
+                    Shown = String.Join(";", Enumerable.Range(1, .Rows - 1).Select(Function(r) .TextMatrix(r, 0) & "=" & .TextMatrix(r, 1)).Where(Function(t) t.StartsWith("Area=") OrElse t.StartsWith("Density=")))
+                End With
+                f.BTN_Cancel.PerformClick()
+            End Sub)
+        WorkspaceScenarioTests.ClickCommand(FORMMenus.tb_Tools_Options)
+        Assert.Equal("Area=meters2;Density=kg/m3", Shown)
+    End Sub
+
 End Class
