@@ -838,6 +838,28 @@ Public Class JunctionFormsTests
         Assert.Equal("Rise", JctObj(J).JPump.ConstraintName(1))
     End Sub
 
+    ' A compressor at 12.5 ft that keeps the name of a constraint set the model no longer has opens
+    ' with its whole data: its elevation shows, and OK keeps it.
+    <Fact>
+    Public Sub CompressorWithAGoneConstraintSetOpensWithItsData()
+        BuildTwoPressureModel()
+        Dim J As Integer = AddJunctionBetween(JunctionTypeEnum.PUMP)
+        ' Automatic sizing is a licensed module: the test starts behind its check.
+        FORMMDI.APS_ANS_SizingMode = aps_ans_sizingmodeEnum.aps_ans_sizingmodeNetwork
+        JctObj(J).Elevation = 12.5
+        JctObj(J).ElevationUnits = "feet"
+        JctObj(J).JPump.AddConstraint("Gone")
+        Dim Shown As String = Nothing
+        Dialogs.Answer(Of PumpForm)(Sub(f)
+                                        Shown = f.TXT_Elevation.Text
+                                        f.BTN_OK.PerformClick()
+                                    End Sub)
+        OpenJunctionWindow(J)
+        Assert.Empty(Dialogs.Messages)
+        Assert.Equal("12.5", Shown)
+        Assert.Equal(12.5!, JctObj(J).Elevation)
+    End Sub
+
     ' Compressor J2 (SolverTests.BuildJunctionModel: 20 psia, 50 ft x 0.1 ft, J2, 50 ft x 0.1 ft,
     ' 14.7 psia) set in its window to a fixed flow with the flow box left empty is undefined:
     ' Analysis > Run shows the checklist and runs nothing. With 0.15 lbm/sec typed it runs. Hand
