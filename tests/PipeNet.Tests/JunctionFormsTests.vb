@@ -216,6 +216,23 @@ Public Class JunctionFormsTests
         Assert.True(NeverShown)
     End Sub
 
+    ' Opening by Time with closing Never: the opening follows its time profile, so the transient
+    ' table is open for it (it stayed greyed out, unlike every other timed opening).
+    <Fact>
+    Public Sub ReliefValveTimedOpeningNeverClosingTakesItsOpeningProfile()
+        BuildTwoPressureModel()
+        Dim J As Integer = AddJunctionBetween(JunctionTypeEnum.RELIEF_VALVE)
+        Dim TableOpen As Boolean
+        Dialogs.Answer(Of ReliefValveForm)(Sub(f)
+                                               f.OPT_OpenType_Time.Checked = True
+                                               f.OPT_CloseType_Never.Checked = True
+                                               TableOpen = f.GRD_TransientData_OpeningTransient.Enabled
+                                               f.BTN_Cancel.PerformClick()
+                                           End Sub)
+        OpenJunctionWindow(J)
+        Assert.True(TableOpen)
+    End Sub
+
     <Fact>
     Public Sub CustomJunctionPickedFillsThePressureJunctionWindow()
         BuildTwoPressureModel()
