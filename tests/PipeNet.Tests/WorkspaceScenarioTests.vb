@@ -109,6 +109,33 @@ Public Class WorkspaceScenarioTests
         Assert.Empty(Dialogs.Messages)
     End Sub
 
+    ' An annotation made in the child HighP and set in its window to show only in the current
+    ' scenario; Clone Without Children of HighP: the clone HighP(2) shows it as HighP does (the
+    ' clone took its showing from the base, HighP's parent, which does not show it).
+    <Fact>
+    Public Sub CloneShowsTheAnnotationsItsSourceShows()
+        Dim Manager As ScenarioMgrControl = ModelWithAChild("HighP", 1)
+        FORMMDI.MNU_EditCreateAnnotation()
+        Dialogs.Answer(Of AnnotationForm)(Sub(f)
+                                                f.txtLabel.Text = "Note"
+                                                f.BTN_OK.PerformClick()
+                                            End Sub)
+        Drag(New Drawing.PointF(200, 200), New Drawing.PointF(300, 260))
+        Dialogs.Answer(Of AnnotationForm)(Sub(f)
+                                                f.OPT_ShowOnlyIn_Current.Checked = True
+                                                f.BTN_OK.PerformClick()
+                                            End Sub)
+        AnnotationMgr.DoAnnotationDoubleClick(CInt(AnnotationOwnerEnum.ownerWorkspace), AnnotationMgr(1).GoAnnotation)
+        Assert.True(AnnotationMgr(1).Hidden(1, ScenarioMgr.Scenario(1).FullPath))
+        Dim Tree As TreeView = Manager.TVW_Scenarios
+        Tree.SelectedNode = Tree.Nodes(0).Nodes(0)
+        KeepTheModelsFluid()
+        Click(Manager, Manager.mCloneWithoutChildren)
+        Assert.EndsWith("/HighP(2)", ScenarioMgr.CurrentPathName)
+        Assert.True(AnnotationMgr(1).IsShownOnWorkspace)
+        Assert.Empty(Dialogs.Messages)
+    End Sub
+
     ' Children A and then B made by Create Child (A is the last scenario), B moved up above A:
     ' View, Last Scenario still goes back to A.
     <Fact>
