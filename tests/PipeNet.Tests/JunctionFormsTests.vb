@@ -192,6 +192,23 @@ Public Class JunctionFormsTests
         Assert.Equal(3.75!, JctObj(J).JScreen.LossValueUser)
     End Sub
 
+    ' A separator whose cost option is All (flag 3), its window opened and OK'd unchanged: it keeps
+    ' All (the window showed Cost Report Only, and OK stored 2).
+    <Fact>
+    Public Sub SeparatorWindowKeepsTheAllCostOption()
+        BuildTwoPressureModel()
+        Dim J As Integer = AddJunctionBetween(JunctionTypeEnum.SEPARATOR_JCT)
+        JctObj(J).JSeparator.OptimizeFlag = optlevelEnum.optlevelCostInObjective
+        Dim Shown As Boolean
+        Dialogs.Answer(Of SeparatorJctForm)(Sub(f)
+                                                Shown = f.OPT_IncludeCost_All.Checked
+                                                f.BTN_OK.PerformClick()
+                                            End Sub)
+        OpenJunctionWindow(J)
+        Assert.True(Shown)
+        Assert.Equal(3, JctObj(J).JSeparator.OptimizeFlag)
+    End Sub
+
     <Fact>
     Public Sub ReliefValveWindowStoresItsClosingTypeAndOpensAgain()
         BuildTwoPressureModel()
