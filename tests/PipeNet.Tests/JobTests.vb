@@ -709,6 +709,46 @@ Public Class JobTests
         Assert.Equal(30, Split.Panel2.Height)
     End Sub
 
+    ' The sizing panel's step buttons: a click on the checked step (Sizing Objective) clears it, so
+    ' no step is checked. The right arrow then has no next step to check, and the left arrow
+    ' checks the last step, Dependent Design Cases.
+    <Fact>
+    Public Sub SizingPanelArrowsWorkAfterTheCheckedStepIsClickedOff()
+        FORMMDI.SetActiveForm(FORMSizingPanel)
+        Application.DoEvents()
+        Dim Steps As DevExpress.XtraBars.Docking2010.WindowsUIButtonPanel = FORMSizingPanel.PNL_SizingButtonPanel
+        Assert.True(Steps.Buttons(0).IsChecked)
+        Dim Objective As CheckBox = Steps.Controls.Cast(Of CheckBox).First(Function(c) c.Tag Is Steps.Buttons(0))
+        GetType(CheckBox).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Objective, {EventArgs.Empty})
+        Assert.False(Steps.Buttons.Cast(Of DevExpress.XtraBars.Docking2010.WindowsUIButton).Any(Function(b) b.IsChecked))
+        FORMSizingPanel.BTN_ButtonPanelRight.PerformClick()
+        Assert.False(Steps.Buttons.Cast(Of DevExpress.XtraBars.Docking2010.WindowsUIButton).Any(Function(b) b.IsChecked))
+        FORMSizingPanel.BTN_ButtonPanelLeft.PerformClick()
+        Assert.True(Steps.Buttons(5).IsChecked)
+        Assert.Equal("Dependent Design Cases", FORMSizingPanel.SplitContainerControl1.Panel1.Text)
+    End Sub
+
+    ' The Size/Cost Assignments page's Junctions tab: both junctions selected and moved by the
+    ' size and cost options menu to Do Not Size - Do Not Include leave the sizing cost
+    ' (optlevelNone), as the same column's click and button do.
+    <Fact>
+    Public Sub SizeCostMenuDoNotIncludeTakesSelectedJunctionsOutOfTheCost()
+        BuildTwoPressureModel()
+        FORMMDI.APS_ANS_SizingMode = aps_ans_sizingmodeEnum.aps_ans_sizingmodeNetwork
+        JctObj(1).SpecificJunctionType.OptimizeFlag = optlevelEnum.optlevelCostInObjective
+        JctObj(2).SpecificJunctionType.OptimizeFlag = optlevelEnum.optlevelCostInObjective
+        FORMMDI.SetActiveForm(FORMSizingPanel)
+        FORMSizingPanel.BTN_ButtonPanelRight.PerformClick()
+        Dim Assign As SizingCostAssignmentsUC = CType(FORMSizingPanel.SplitContainerControl1.Panel1.Controls(0), SizingCostAssignmentsUC)
+        Dim Tabs As TabControl = CType(GetType(SizingCostAssignmentsUC).GetField("_TBS_SizeCostAssignmentsType", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Assign), TabControl)
+        Tabs.SelectedIndex = 3
+        Assign.BTN_Select_All.PerformClick()
+        Assign.BTN_SizeAndCostOptions.PerformClick()
+        GetType(ToolStrip).GetMethod("OnItemClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Assign.mEditSizeCostOptions, {New ToolStripItemClickedEventArgs(Assign.mDoNotSizeNotInclude)})
+        Assert.Equal(optlevelEnum.optlevelNone, CType(JctObj(1).SpecificJunctionType.OptimizeFlag, optlevelEnum))
+        Assert.Equal(optlevelEnum.optlevelNone, CType(JctObj(2).SpecificJunctionType.OptimizeFlag, optlevelEnum))
+    End Sub
+
     <Fact>
     Public Sub GoalSeekRaisesTheInletPressureUntilThePipeCarriesTheGoalFlow()
         BuildTwoPressureModel()
