@@ -749,6 +749,49 @@ Public Class JobTests
         Assert.Equal(optlevelEnum.optlevelNone, CType(JctObj(2).SpecificJunctionType.OptimizeFlag, optlevelEnum))
     End Sub
 
+    ' A pump (J3) in the two-pressure model and a maximum cost group "Max" made on the Size/Cost
+    ' Assignments page's Comp./Fans tab, then a child scenario of the base (Create Child; it holds
+    ' no pump in a group of that type). Back in the base, a click in the pump's row under Max
+    ' (material) moves the pump out of Not in Group into the group.
+    <Fact>
+    Public Sub PumpMovesIntoAMaximumCostGroupInAModelWithAChildScenario()
+        Dim Flags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        Dim PumpsTab = Function() As SizingCostAssignmentsUC
+                           FORMMDI.SetActiveForm(FORMSizingPanel)
+                           FORMSizingPanel.ReloadSelectedSizingPanel()
+                           FORMSizingPanel.BTN_ButtonPanelRight.PerformClick()
+                           Dim Page As SizingCostAssignmentsUC = CType(FORMSizingPanel.SplitContainerControl1.Panel1.Controls(0), SizingCostAssignmentsUC)
+                           CType(GetType(SizingCostAssignmentsUC).GetField("_TBS_SizeCostAssignmentsType", Flags).GetValue(Page), TabControl).SelectedIndex = 1
+                           Return Page
+                       End Function
+        Dim Manager As ScenarioMgrControl = WorkspaceScenarioTests.ModelWithAChild("Child", 1,
+            Sub()
+                FORMMDI.APS_ANS_SizingMode = aps_ans_sizingmodeEnum.aps_ans_sizingmodeNetwork
+                Dialogs.Answer(Of NameForm)(Sub(f)
+                                                f.TXT_Name.Text = "Max"
+                                                f.BTN_OK.PerformClick()
+                                            End Sub)
+                PumpsTab().BTN_NewGroup.PerformClick()
+            End Sub,
+            Sub()
+                BuildTwoPressureModel()
+                Assert.Equal("", New AFTAPI.AFTAPIService().AFTAPIAddJctByCoords(JunctionTypeEnum.PUMP, 3, 300, 300))
+            End Sub)
+        Dim Tree As TreeView = Manager.TVW_Scenarios
+        Tree.SelectedNode = Tree.Nodes(0)
+        WorkspaceScenarioTests.KeepTheModelsFluid()
+        Manager.LoadSelectedScenario(Tree, True)
+        Dim Pump As Integer = JctIndexFromTag(3)
+        Dim Grid As RENVEVIAGrid = PumpsTab().GRD_SizeCostAssignments
+        Dim Row As Integer = Enumerable.Range(3, Grid.Rows - 3).First(Function(r) CInt(Grid.RowData(r)) = Pump)
+        Dim Col As Integer = Enumerable.Range(0, Grid.Cols).First(Function(c) Grid.TextMatrix(2, c) = "Max")
+        GraphOutputTests.ClickCell(Grid, Row, Col)
+        Grid.GetType().GetMethod("OnClick", Flags).Invoke(Grid, {EventArgs.Empty})
+        Assert.Empty(Dialogs.Messages)
+        Assert.Equal("Max", JctObj(Pump).GetMaxCostGroup(optobjCostTypeEnum.optobjCostTypeMaterial))
+        Assert.True(WkspGroups(CInt(Grid.ColData(Col))).IsJctInGroup(JctObj(Pump).Number))
+    End Sub
+
     <Fact>
     Public Sub GoalSeekRaisesTheInletPressureUntilThePipeCarriesTheGoalFlow()
         BuildTwoPressureModel()
