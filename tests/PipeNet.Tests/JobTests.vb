@@ -792,6 +792,43 @@ Public Class JobTests
         Assert.True(WkspGroups(CInt(Grid.ColData(Col))).IsJctInGroup(JctObj(Pump).Number))
     End Sub
 
+    ' The two-pressure model with a common size group "Size" made on the Size/Cost Assignments
+    ' page, then a child scenario of the base (Create Child). Back in the base, the pipe set to
+    ' Auto Size (size changes) and a click in its row under Size moves it out of Not in Group
+    ' into the group.
+    <Fact>
+    Public Sub PipeMovesIntoACommonSizeGroupInAModelWithAChildScenario()
+        Dim Flags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        Dim PipesTab = Function() As SizingCostAssignmentsUC
+                           FORMMDI.SetActiveForm(FORMSizingPanel)
+                           FORMSizingPanel.ReloadSelectedSizingPanel()
+                           FORMSizingPanel.BTN_ButtonPanelRight.PerformClick()
+                           Return CType(FORMSizingPanel.SplitContainerControl1.Panel1.Controls(0), SizingCostAssignmentsUC)
+                       End Function
+        Dim Manager As ScenarioMgrControl = WorkspaceScenarioTests.ModelWithAChild("Child", 1,
+            Sub()
+                FORMMDI.APS_ANS_SizingMode = aps_ans_sizingmodeEnum.aps_ans_sizingmodeNetwork
+                Dialogs.Answer(Of NameForm)(Sub(f)
+                                                f.TXT_Name.Text = "Size"
+                                                f.BTN_OK.PerformClick()
+                                            End Sub)
+                PipesTab().BTN_NewGroup.PerformClick()
+            End Sub)
+        Manager.TVW_Scenarios.SelectedNode = Manager.TVW_Scenarios.Nodes(0)
+        WorkspaceScenarioTests.KeepTheModelsFluid()
+        Manager.LoadSelectedScenario(Manager.TVW_Scenarios, True)
+        Dim Assign As SizingCostAssignmentsUC = PipesTab()
+        Assign.BTN_Select_All.PerformClick()
+        CType(GetType(SizingCostAssignmentsUC).GetField("_BTN_SizeChanges", Flags).GetValue(Assign), Button).PerformClick()
+        Dim Grid As RENVEVIAGrid = Assign.GRD_SizeCostAssignments
+        Dim Col As Integer = Enumerable.Range(0, Grid.Cols).First(Function(c) Grid.TextMatrix(2, c) = "Size")
+        Grid.ShowCell(3, Col)
+        GraphOutputTests.ClickCell(Grid, 3, Col)
+        Grid.GetType().GetMethod("OnClick", Flags).Invoke(Grid, {EventArgs.Empty})
+        Assert.Empty(Dialogs.Messages)
+        Assert.True(WkspGroups(CInt(Grid.ColData(Col))).IsPipeInGroup(PipeObj(1).Number))
+    End Sub
+
     <Fact>
     Public Sub GoalSeekRaisesTheInletPressureUntilThePipeCarriesTheGoalFlow()
         BuildTwoPressureModel()
