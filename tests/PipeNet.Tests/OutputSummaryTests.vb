@@ -624,6 +624,32 @@ Public Class OutputSummaryTests
         Assert.Equal(1.0, Cell(FORMOutput.GRDLST_JunctionOutput(0), 1, "Design Factor"), 6)
     End Sub
 
+    ' The chain model's Output Control with the pipe P2 unticked and only the selected pipes shown
+    ' (P1, P3, P4, P5); its Select Special with P2 ticked and P3 unticked: the list holds P1, P2,
+    ' P4 and P5, all ticked.
+    <Fact>
+    Public Sub SelectSpecialPipesWhileOnlyTheSelectedAreShown()
+        BuildChainModel()
+        Dim Listed As String = ""
+        Dialogs.Answer(Of OutputPreferenceForm)(Sub(f)
+                                                    f.LST_ShowPipes.AFTListSetCheckedItem(PipeIndexFromTag(2), False)
+                                                    f.OPT_DisplayPipes_Selected.Checked = True
+                                                    PipeFormsTests.ShowTabOf(f.BTN_SelectSpecialPipes, f.TAB_Output)
+                                                    Dialogs.Answer(Of SelectSpecialForm)(Sub(g)
+                                                                                             g.LST_ShowPipes.AFTListSetCheckedItem(PipeIndexFromTag(2), True)
+                                                                                             g.LST_ShowPipes.AFTListSetCheckedItem(PipeIndexFromTag(3), False)
+                                                                                             g.BTN_OK.PerformClick()
+                                                                                         End Sub)
+                                                    f.BTN_SelectSpecialPipes.PerformClick()
+                                                    Listed = String.Join(",", f.LST_ShowPipes.AFTList.Select(Function(i) PipeObj(i.Value).Number)) & " " & f.LST_ShowPipes.CheckedItems.Count
+                                                    f.BTN_Cancel.PerformClick()
+                                                End Sub)
+        FORMMDI.MNU_AnalysisOutput()
+
+        Assert.Empty(Dialogs.Messages)
+        Assert.Equal("1,2,4,5 4", Listed)
+    End Sub
+
     ' After a run of the chain model, the valve J3 unticked in the Output Control's Show Pipes/Jcts
     ' list: All Junctions lists 1, 2, 4, 5 and 6, and the Valve page, J3's type's, is gone.
     <Fact>
