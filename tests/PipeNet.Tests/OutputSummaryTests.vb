@@ -650,6 +650,40 @@ Public Class OutputSummaryTests
         Assert.Equal("1,2,4,5 4", Listed)
     End Sub
 
+    ' In the Output Control's pipe table the row P Stag. In given bar, then Make Same Units: Cancel
+    ' changes no pressure; "Change only the current output type" gives every pressure of the pipe
+    ' table bar and leaves the junction table's psia.
+    <Fact>
+    Public Sub MakeSameUnitsChangesOnlyWhatItsChoiceSays()
+        BuildChainModel()
+        Dim Pressures = Function(Order() As OutputDisplayStruct, Num As Integer, Params() As COutputParam) String.Join(",", Order.Skip(1).Take(Num).Where(Function(d) d.ParamID > 0 AndAlso Params(d.ParamID).UnitType = 6).Select(Function(d) d.OutputDisplayUnits).Distinct())
+        Dim Seen As New List(Of String)
+        Dialogs.Answer(Of OutputPreferenceForm)(Sub(f)
+                                                    f.TBS_OutputType.SelectedTab = f.TBS_OutputType.TabPages("ot2")
+                                                    GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.TBS_OutputType, {EventArgs.Empty})
+                                                    Dim Row As Integer = Enumerable.Range(1, f.GRD_OutputTypeParamsShown.Rows - 1).First(Function(r) f.GRD_OutputTypeParamsShown.TextMatrix(r, 1) = "Pressure Stagnation Inlet")
+                                                    For Each Cancel As Boolean In {True, False}
+                                                        Dim ByCancel As Boolean = Cancel
+                                                        f.GRD_OutputTypeParamsShown.Row = Row
+                                                        f.GRD_OutputTypeParamsShown.TextMatrix(Row, 2) = "bar"
+                                                        Dialogs.Answer(Of GeneralOptionsForm)(Sub(g)
+                                                                                                  If ByCancel Then
+                                                                                                      g.BTN_Cancel.PerformClick()
+                                                                                                  Else
+                                                                                                      g.OPT_GeneralOptions_Option1.Checked = True
+                                                                                                      g.BTN_OK.PerformClick()
+                                                                                                  End If
+                                                                                              End Sub)
+                                                        f.BTN_MakeSameUnits.PerformClick()
+                                                        Seen.Add(Pressures(OutputData.DisplayOrderPipe, OutputData.NumPipeParamsUsed, PipeOutputParams) & " " & Pressures(OutputData.DisplayOrderJct, OutputData.NumJctParamsUsed, JctOutputParams))
+                                                    Next
+                                                    f.BTN_Cancel.PerformClick()
+                                                End Sub)
+        FORMMDI.MNU_AnalysisOutput()
+        Assert.Empty(Dialogs.Messages)
+        Assert.Equal({"psia psia", "bar psia"}, Seen)
+    End Sub
+
     ' After a run of the chain model, the valve J3 unticked in the Output Control's Show Pipes/Jcts
     ' list: All Junctions lists 1, 2, 4, 5 and 6, and the Valve page, J3's type's, is gone.
     <Fact>
