@@ -1437,4 +1437,12 @@ Public Class GraphOutputTests
         Assert.Equal({"N/A", "N/A", "N/A"}, {"Twall In", "T Outer Surf Out", "T Ambient"}.Select(Function(h) Grid.TextMatrix(1, ColumnOf(Grid, h))))
     End Sub
 
+    ' A quick graph of a time simulation shown in days reads each row's time back as seconds:
+    ' 90061 s, shown "1d 01:01:01", is 86400 + 3600 + 60 + 1 s again.
+    <Fact>
+    Public Sub QuickGraphReadsATimeShownInDaysBackAsSeconds()
+        Dim Shown As String = TimeDisplay(90061, True, False)
+        Assert.Equal(90061.0!, OUTPUT.ConvertTimeFormat(TimeFormatIndexes.DayTime, Shown, "seconds"))
+    End Sub
+
 End Class
