@@ -38,6 +38,7 @@ Partial Class OutputForm
         If aGrid.MouseDownRow > 0 And aGrid.MouseDownCol > 0 Then
             'pipe row and column were clicked
             pPipe = aGrid.RowData(aGrid.MouseDownRow)
+            If pPipe <= 0 Then Exit Sub
 
             'populate graph diagram
             Dim FORMResultsDiagram As New ResultsDiagramForm
@@ -148,8 +149,8 @@ Partial Class OutputForm
                     Exit Sub 'no units for a text only output
                 End If
 
-                Dim LocX As Integer = eventArgs.X + GRD_PipeHeatTransfer.Left
-                Dim LocY As Integer = eventArgs.Y + GRD_PipeHeatTransfer.Top
+                Dim LocX As Integer = eventArgs.X
+                Dim LocY As Integer = eventArgs.Y
                 With mQuickGraphUnits
                     ' The menu is shared, so every item's visibility is set on each show. For this
                     ' grid only the pipe heat exchanger diagram item is offered.
@@ -257,8 +258,8 @@ Partial Class OutputForm
                 If PipeInternalParams(pPosition).TextOnlyOutput Then
                     Exit Sub 'no graphing for a text only output
                 End If
-                Dim LocX As Integer = eventArgs.X + GRD_PipeInternal.Left
-                Dim LocY As Integer = eventArgs.Y + GRD_PipeInternal.Top
+                Dim LocX As Integer = eventArgs.X
+                Dim LocY As Integer = eventArgs.Y
                 With mQuickGraphUnits
 
                     ' Column 1 offers no quick graph item. All other columns do.
@@ -449,6 +450,7 @@ Partial Class OutputForm
 
                 Result = False
                 PipeParam = CInteger(Form.TXT_Name.Text, Result)
+                If PipeParam < LBound(PipeOutputParams) Or PipeParam > UBound(PipeOutputParams) Then Return
                 ' Sized to MaxPipeIndex so that PipeVals(PipeNum) is in range for any index that
                 ' passed the check above.
                 ReDim PipeVals(GlobalMod.MaxPipeIndex)
@@ -525,7 +527,7 @@ Partial Class OutputForm
             Dim pRow As Integer = aGrid.MouseDownRow
             Dim pCol As Integer = aGrid.MouseDownCol
             'get parameter from column number
-            If (pCol = 0) Then
+            If (pCol = 0) Or pRow < 0 Then
                 Exit Sub
             End If
             Dim pPosition As Integer = GetOutputParameterIndex(COMPDATA.objtypesEnum.objtypePipe, pCol)
@@ -589,8 +591,8 @@ Partial Class OutputForm
                         Exit Sub 'no units for a text only output
                     End If
 
-                    Dim LocX As Integer = eventArgs.X + GRD_PipeOutput.Left
-                    Dim LocY As Integer = eventArgs.Y + GRD_PipeOutput.Top
+                    Dim LocX As Integer = eventArgs.X
+                    Dim LocY As Integer = eventArgs.Y
                     With mQuickGraphUnits
                         mQuickGraph.Visible = False
                         mPipeHxResultsDiagram.Visible = False

@@ -115,8 +115,8 @@ Partial Class SizingCostAssignments_UC
                         End If
                     End If
 
-                    ' A repeated group sort reverses the order; other clicks start ascending.
-                    If (sortType = sortTypeEnum.sortTypeSingleGroup And previousSortColumn = SortColumn And previousSortType = sortType) Or (sortType <> sortTypeEnum.sortTypeNumber And sortType = previousSortType) Then
+                    ' A repeated sort reverses the order; other clicks start ascending.
+                    If (sortType = sortTypeEnum.sortTypeSingleGroup And previousSortColumn = SortColumn And previousSortType = sortType) Or (sortType <> sortTypeEnum.sortTypeSingleGroup And sortType = previousSortType) Then
                         SortAscending = Not SortAscending
                     Else
                         SortAscending = True
@@ -655,6 +655,7 @@ Partial Class SizingCostAssignments_UC
                 mNewGroup.Text = "New Maximum Cost Group..."
                 mDeleteGroup.Text = "Delete Maximum Cost Group"
                 mRenameGroup.Text = "Rename Maximum Cost Group"
+                NumGroups = GetNumCommonSizeGroups(If(ActiveSizeCostObjType = sizecostTypeEnum.sizecostPumps, CGroup.grouptypeEnum.grouptypeMaxCostPumpMaterial, CGroup.grouptypeEnum.grouptypeMaxCostCVMaterial))
                 mAddSelectedtoGroup.Visible = False
                 If NumGroups > 0 Then
                     mDeleteGroup.Enabled = True

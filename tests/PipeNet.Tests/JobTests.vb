@@ -709,6 +709,126 @@ Public Class JobTests
         Assert.Equal(30, Split.Panel2.Height)
     End Sub
 
+    ' The sizing panel's step buttons: a click on the checked step (Sizing Objective) clears it, so
+    ' no step is checked. The right arrow then has no next step to check, and the left arrow
+    ' checks the last step, Dependent Design Cases.
+    <Fact>
+    Public Sub SizingPanelArrowsWorkAfterTheCheckedStepIsClickedOff()
+        FORMMDI.SetActiveForm(FORMSizingPanel)
+        Application.DoEvents()
+        Dim Steps As DevExpress.XtraBars.Docking2010.WindowsUIButtonPanel = FORMSizingPanel.PNL_SizingButtonPanel
+        Assert.True(Steps.Buttons(0).IsChecked)
+        Dim Objective As CheckBox = Steps.Controls.Cast(Of CheckBox).First(Function(c) c.Tag Is Steps.Buttons(0))
+        GetType(CheckBox).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Objective, {EventArgs.Empty})
+        Assert.False(Steps.Buttons.Cast(Of DevExpress.XtraBars.Docking2010.WindowsUIButton).Any(Function(b) b.IsChecked))
+        FORMSizingPanel.BTN_ButtonPanelRight.PerformClick()
+        Assert.False(Steps.Buttons.Cast(Of DevExpress.XtraBars.Docking2010.WindowsUIButton).Any(Function(b) b.IsChecked))
+        FORMSizingPanel.BTN_ButtonPanelLeft.PerformClick()
+        Assert.True(Steps.Buttons(5).IsChecked)
+        Assert.Equal("Dependent Design Cases", FORMSizingPanel.SplitContainerControl1.Panel1.Text)
+    End Sub
+
+    ' The Size/Cost Assignments page's Junctions tab: both junctions selected and moved by the
+    ' size and cost options menu to Do Not Size - Do Not Include leave the sizing cost
+    ' (optlevelNone), as the same column's click and button do.
+    <Fact>
+    Public Sub SizeCostMenuDoNotIncludeTakesSelectedJunctionsOutOfTheCost()
+        BuildTwoPressureModel()
+        FORMMDI.APS_ANS_SizingMode = aps_ans_sizingmodeEnum.aps_ans_sizingmodeNetwork
+        JctObj(1).SpecificJunctionType.OptimizeFlag = optlevelEnum.optlevelCostInObjective
+        JctObj(2).SpecificJunctionType.OptimizeFlag = optlevelEnum.optlevelCostInObjective
+        FORMMDI.SetActiveForm(FORMSizingPanel)
+        FORMSizingPanel.BTN_ButtonPanelRight.PerformClick()
+        Dim Assign As SizingCostAssignmentsUC = CType(FORMSizingPanel.SplitContainerControl1.Panel1.Controls(0), SizingCostAssignmentsUC)
+        Dim Tabs As TabControl = CType(GetType(SizingCostAssignmentsUC).GetField("_TBS_SizeCostAssignmentsType", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Assign), TabControl)
+        Tabs.SelectedIndex = 3
+        Assign.BTN_Select_All.PerformClick()
+        Assign.BTN_SizeAndCostOptions.PerformClick()
+        GetType(ToolStrip).GetMethod("OnItemClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Assign.mEditSizeCostOptions, {New ToolStripItemClickedEventArgs(Assign.mDoNotSizeNotInclude)})
+        Assert.Equal(optlevelEnum.optlevelNone, CType(JctObj(1).SpecificJunctionType.OptimizeFlag, optlevelEnum))
+        Assert.Equal(optlevelEnum.optlevelNone, CType(JctObj(2).SpecificJunctionType.OptimizeFlag, optlevelEnum))
+    End Sub
+
+    ' A pump (J3) in the two-pressure model and a maximum cost group "Max" made on the Size/Cost
+    ' Assignments page's Comp./Fans tab, then a child scenario of the base (Create Child; it holds
+    ' no pump in a group of that type). Back in the base, a click in the pump's row under Max
+    ' (material) moves the pump out of Not in Group into the group.
+    <Fact>
+    Public Sub PumpMovesIntoAMaximumCostGroupInAModelWithAChildScenario()
+        Dim Flags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        Dim PumpsTab = Function() As SizingCostAssignmentsUC
+                           FORMMDI.SetActiveForm(FORMSizingPanel)
+                           FORMSizingPanel.ReloadSelectedSizingPanel()
+                           FORMSizingPanel.BTN_ButtonPanelRight.PerformClick()
+                           Dim Page As SizingCostAssignmentsUC = CType(FORMSizingPanel.SplitContainerControl1.Panel1.Controls(0), SizingCostAssignmentsUC)
+                           CType(GetType(SizingCostAssignmentsUC).GetField("_TBS_SizeCostAssignmentsType", Flags).GetValue(Page), TabControl).SelectedIndex = 1
+                           Return Page
+                       End Function
+        Dim Manager As ScenarioMgrControl = WorkspaceScenarioTests.ModelWithAChild("Child", 1,
+            Sub()
+                FORMMDI.APS_ANS_SizingMode = aps_ans_sizingmodeEnum.aps_ans_sizingmodeNetwork
+                Dialogs.Answer(Of NameForm)(Sub(f)
+                                                f.TXT_Name.Text = "Max"
+                                                f.BTN_OK.PerformClick()
+                                            End Sub)
+                PumpsTab().BTN_NewGroup.PerformClick()
+            End Sub,
+            Sub()
+                BuildTwoPressureModel()
+                Assert.Equal("", New AFTAPI.AFTAPIService().AFTAPIAddJctByCoords(JunctionTypeEnum.PUMP, 3, 300, 300))
+            End Sub)
+        Dim Tree As TreeView = Manager.TVW_Scenarios
+        Tree.SelectedNode = Tree.Nodes(0)
+        WorkspaceScenarioTests.KeepTheModelsFluid()
+        Manager.LoadSelectedScenario(Tree, True)
+        Dim Pump As Integer = JctIndexFromTag(3)
+        Dim Grid As RENVEVIAGrid = PumpsTab().GRD_SizeCostAssignments
+        Dim Row As Integer = Enumerable.Range(3, Grid.Rows - 3).First(Function(r) CInt(Grid.RowData(r)) = Pump)
+        Dim Col As Integer = Enumerable.Range(0, Grid.Cols).First(Function(c) Grid.TextMatrix(2, c) = "Max")
+        GraphOutputTests.ClickCell(Grid, Row, Col)
+        Grid.GetType().GetMethod("OnClick", Flags).Invoke(Grid, {EventArgs.Empty})
+        Assert.Empty(Dialogs.Messages)
+        Assert.Equal("Max", JctObj(Pump).GetMaxCostGroup(optobjCostTypeEnum.optobjCostTypeMaterial))
+        Assert.True(WkspGroups(CInt(Grid.ColData(Col))).IsJctInGroup(JctObj(Pump).Number))
+    End Sub
+
+    ' The two-pressure model with a common size group "Size" made on the Size/Cost Assignments
+    ' page, then a child scenario of the base (Create Child). Back in the base, the pipe set to
+    ' Auto Size (size changes) and a click in its row under Size moves it out of Not in Group
+    ' into the group.
+    <Fact>
+    Public Sub PipeMovesIntoACommonSizeGroupInAModelWithAChildScenario()
+        Dim Flags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        Dim PipesTab = Function() As SizingCostAssignmentsUC
+                           FORMMDI.SetActiveForm(FORMSizingPanel)
+                           FORMSizingPanel.ReloadSelectedSizingPanel()
+                           FORMSizingPanel.BTN_ButtonPanelRight.PerformClick()
+                           Return CType(FORMSizingPanel.SplitContainerControl1.Panel1.Controls(0), SizingCostAssignmentsUC)
+                       End Function
+        Dim Manager As ScenarioMgrControl = WorkspaceScenarioTests.ModelWithAChild("Child", 1,
+            Sub()
+                FORMMDI.APS_ANS_SizingMode = aps_ans_sizingmodeEnum.aps_ans_sizingmodeNetwork
+                Dialogs.Answer(Of NameForm)(Sub(f)
+                                                f.TXT_Name.Text = "Size"
+                                                f.BTN_OK.PerformClick()
+                                            End Sub)
+                PipesTab().BTN_NewGroup.PerformClick()
+            End Sub)
+        Manager.TVW_Scenarios.SelectedNode = Manager.TVW_Scenarios.Nodes(0)
+        WorkspaceScenarioTests.KeepTheModelsFluid()
+        Manager.LoadSelectedScenario(Manager.TVW_Scenarios, True)
+        Dim Assign As SizingCostAssignmentsUC = PipesTab()
+        Assign.BTN_Select_All.PerformClick()
+        CType(GetType(SizingCostAssignmentsUC).GetField("_BTN_SizeChanges", Flags).GetValue(Assign), Button).PerformClick()
+        Dim Grid As RENVEVIAGrid = Assign.GRD_SizeCostAssignments
+        Dim Col As Integer = Enumerable.Range(0, Grid.Cols).First(Function(c) Grid.TextMatrix(2, c) = "Size")
+        Grid.ShowCell(3, Col)
+        GraphOutputTests.ClickCell(Grid, 3, Col)
+        Grid.GetType().GetMethod("OnClick", Flags).Invoke(Grid, {EventArgs.Empty})
+        Assert.Empty(Dialogs.Messages)
+        Assert.True(WkspGroups(CInt(Grid.ColData(Col))).IsPipeInGroup(PipeObj(1).Number))
+    End Sub
+
     <Fact>
     Public Sub GoalSeekRaisesTheInletPressureUntilThePipeCarriesTheGoalFlow()
         BuildTwoPressureModel()

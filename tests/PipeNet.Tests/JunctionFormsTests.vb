@@ -192,6 +192,23 @@ Public Class JunctionFormsTests
         Assert.Equal(3.75!, JctObj(J).JScreen.LossValueUser)
     End Sub
 
+    ' A separator whose cost option is All (flag 3), its window opened and OK'd unchanged: it keeps
+    ' All (the window showed Cost Report Only, and OK stored 2).
+    <Fact>
+    Public Sub SeparatorWindowKeepsTheAllCostOption()
+        BuildTwoPressureModel()
+        Dim J As Integer = AddJunctionBetween(JunctionTypeEnum.SEPARATOR_JCT)
+        JctObj(J).JSeparator.OptimizeFlag = optlevelEnum.optlevelCostInObjective
+        Dim Shown As Boolean
+        Dialogs.Answer(Of SeparatorJctForm)(Sub(f)
+                                                Shown = f.OPT_IncludeCost_All.Checked
+                                                f.BTN_OK.PerformClick()
+                                            End Sub)
+        OpenJunctionWindow(J)
+        Assert.True(Shown)
+        Assert.Equal(3, JctObj(J).JSeparator.OptimizeFlag)
+    End Sub
+
     <Fact>
     Public Sub ReliefValveWindowStoresItsClosingTypeAndOpensAgain()
         BuildTwoPressureModel()
@@ -214,6 +231,23 @@ Public Class JunctionFormsTests
         Assert.Equal(3, JctObj(J).JReliefValve.ClosingType)
         Assert.Equal(20.0!, JctObj(J).JReliefValve.CrackPressure)
         Assert.True(NeverShown)
+    End Sub
+
+    ' Opening by Time with closing Never: the opening follows its time profile, so the transient
+    ' table is open for it (it stayed greyed out, unlike every other timed opening).
+    <Fact>
+    Public Sub ReliefValveTimedOpeningNeverClosingTakesItsOpeningProfile()
+        BuildTwoPressureModel()
+        Dim J As Integer = AddJunctionBetween(JunctionTypeEnum.RELIEF_VALVE)
+        Dim TableOpen As Boolean
+        Dialogs.Answer(Of ReliefValveForm)(Sub(f)
+                                               f.OPT_OpenType_Time.Checked = True
+                                               f.OPT_CloseType_Never.Checked = True
+                                               TableOpen = f.GRD_TransientData_OpeningTransient.Enabled
+                                               f.BTN_Cancel.PerformClick()
+                                           End Sub)
+        OpenJunctionWindow(J)
+        Assert.True(TableOpen)
     End Sub
 
     <Fact>
@@ -536,6 +570,36 @@ Public Class JunctionFormsTests
         Assert.Equal(29.3075, CDbl(K), 2)
     End Sub
 
+    ' A round-edged orifice of r/D 0.1, 0.002 ft2 between pipes of 0.1 ft ID (area ratio 0.254648
+    ' up- and downstream): by hand zeta = 0.03 + 0.47 x 10^-0.77 = 0.109817 and
+    ' K = ((1 - f) + zeta^0.5 (1 - f)^0.375)^2 / f^2 = 16.7489 (16.7485 on the window's 0.25465).
+    <Fact>
+    Public Sub RoundEdgedOrificeKFromItsRadiusRatio()
+        BuildTwoPressureModel()
+        Dim J As Integer = AddJunctionBetween(JunctionTypeEnum.ORIFICE)
+        For Each Tag As Integer In {2, 3}
+            PipeObj(PipeIndexFromTag(Tag)).IDUnits = "feet"
+            PipeObj(PipeIndexFromTag(Tag)).ID = 0.1
+        Next
+        With JctObj(J).JOrifice
+            .FlowAreaType = 0
+            .FlowArea = 0.002
+            .FlowAreaUnits = "feet2"
+        End With
+        Dim K As String = Nothing
+        Dialogs.Answer(Of OrificeForm)(Sub(f)
+                                           f.OPT_OrificeType_Round.Checked = True
+                                           f.OPT_Loss_KConstant.Checked = True
+                                           f.TXT_R_D.Text = "0.1"
+                                           GetType(Control).GetMethod("OnLeave", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.TXT_R_D, {EventArgs.Empty})
+                                           K = f.TXT_Loss.Text
+                                           f.BTN_Cancel.PerformClick()
+                                       End Sub)
+        OpenJunctionWindow(J)
+        Assert.Empty(Dialogs.Messages)
+        Assert.Equal(16.7489, CDbl(K), 2)
+    End Sub
+
     ' A sharp orifice of 1 in diameter between pipes of 2 in ID (area ratio 0.25), its flow area
     ' given as a diameter, with the base area type set to the user area: the user area takes the
     ' orifice's area, pi/4 (1/12 ft)^2 = 0.005454154 ft2, and K on it is by hand
@@ -808,6 +872,28 @@ Public Class JunctionFormsTests
         Assert.Equal("Rise", JctObj(J).JPump.ConstraintName(1))
     End Sub
 
+    ' A compressor at 12.5 ft that keeps the name of a constraint set the model no longer has opens
+    ' with its whole data: its elevation shows, and OK keeps it.
+    <Fact>
+    Public Sub CompressorWithAGoneConstraintSetOpensWithItsData()
+        BuildTwoPressureModel()
+        Dim J As Integer = AddJunctionBetween(JunctionTypeEnum.PUMP)
+        ' Automatic sizing is a licensed module: the test starts behind its check.
+        FORMMDI.APS_ANS_SizingMode = aps_ans_sizingmodeEnum.aps_ans_sizingmodeNetwork
+        JctObj(J).Elevation = 12.5
+        JctObj(J).ElevationUnits = "feet"
+        JctObj(J).JPump.AddConstraint("Gone")
+        Dim Shown As String = Nothing
+        Dialogs.Answer(Of PumpForm)(Sub(f)
+                                        Shown = f.TXT_Elevation.Text
+                                        f.BTN_OK.PerformClick()
+                                    End Sub)
+        OpenJunctionWindow(J)
+        Assert.Empty(Dialogs.Messages)
+        Assert.Equal("12.5", Shown)
+        Assert.Equal(12.5!, JctObj(J).Elevation)
+    End Sub
+
     ' Compressor J2 (SolverTests.BuildJunctionModel: 20 psia, 50 ft x 0.1 ft, J2, 50 ft x 0.1 ft,
     ' 14.7 psia) set in its window to a fixed flow with the flow box left empty is undefined:
     ' Analysis > Run shows the checklist and runs nothing. With 0.15 lbm/sec typed it runs. Hand
@@ -981,6 +1067,36 @@ Public Class JunctionFormsTests
 
         Assert.True(Offered)
         Assert.Equal(2, WorkspacePref.GridLineStyle)
+    End Sub
+
+    ' Automated sizing in use, an orifice's loss multipliers: diameter 2 with a CdA multiplier of
+    ' 1.2 and no loss multiplier, OK'd, reopened and OK'd again, keeps the 1.2 (it was shown blank
+    ' and saved as blank).
+    <Fact>
+    Public Sub OrificeWindowKeepsACdAMultiplierWithoutALossMultiplier()
+        BuildTwoPressureModel()
+        FORMMDI.APS_ANS_SizingMode = aps_ans_sizingmodeEnum.aps_ans_sizingmodeNetwork
+        Dim Api As New AFTAPI.AFTAPIService
+        Assert.Equal("", Api.AFTAPIAddJctByCoords(JunctionTypeEnum.ORIFICE, 3, 700, 100))
+        Dim J As Integer = JctIndexFromTag(3)
+        Dim Shown As String = Nothing
+        Dialogs.Answer(Of OrificeForm)(Sub(f)
+                                           f.OPT_OrificeType_User.Checked = True
+                                           f.OPT_Loss_KConstant.Checked = True
+                                           f.TXT_Loss.Text = "2.5"
+                                           f.GRD_LossMultiplier.TextMatrix(1, 1) = "2"
+                                           f.GRD_LossMultiplier.TextMatrix(1, 4) = "1.2"
+                                           f.BTN_OK.PerformClick()
+                                       End Sub)
+        OpenJunctionWindow(J)
+        Dialogs.Answer(Of OrificeForm)(Sub(f)
+                                           Shown = f.GRD_LossMultiplier.TextMatrix(1, 4)
+                                           f.BTN_OK.PerformClick()
+                                       End Sub)
+        OpenJunctionWindow(J)
+        Assert.Empty(Dialogs.Messages)
+        Assert.Equal("1.2", Shown)
+        Assert.Equal(1.2!, JctObj(J).JOrifice.LossMultipliers.YValue(1, 3))
     End Sub
 
 End Class

@@ -320,6 +320,20 @@ Public Class PipeFormsTests
         Assert.Equal("1.50", TotalK)
     End Sub
 
+    ' Equivalent lengths from the English table: one swing check valve in a 1.5 in. schedule 40
+    ' pipe (ID 1.61 in., Hazen-Williams C 120) is 9 ft, as the metric table's 2.7 m.
+    <Fact>
+    Public Sub SwingCheckValveEquivalentLengthInA1HalfInchPipe()
+        BuildTwoPressureModel()
+        SystemData.AltLossFactorMethod = alternateLossMethodEnum.alternateLossMethodEquivLength_English
+        With PipeObj(1)
+            .IDUnits = "inches"
+            .ID = 1.61
+            .PipeEquivLengthTableQuantities(7) = 1
+            Assert.Equal(9.0!, .Update_Pipe_EquivLength_Total())
+        End With
+    End Sub
+
     ' A pipe exit (K 1.0) and two couplings picked: the couplings, flange-category items, add no K
     ' (total 1.00, in the window and for the solver) and are kept with the pipe's fittings on OK
     ' (the category was left out of the loss data string).
@@ -527,6 +541,29 @@ Public Class PipeFormsTests
         Assert.Equal(1, SystemData.NumberOfProjectFluids)
         Assert.Equal("Methane", SystemData.ProjectFluid(1).FluidName)
         Assert.Equal(16.043!, SystemData.ProjectFluid(1).MolecularWeight)
+    End Sub
+
+    ' A helical pipe on a 6 in. coil with a 2 in. tube: the tube diameter's units changed to feet
+    ' show the same tube, 0.16667 ft, with no message (the 2 was read as 2 ft against the coil,
+    ' refused and cleared).
+    <Fact>
+    Public Sub CoilTubeDiameterFollowsItsUnitsChange()
+        BuildTwoPressureModel(20, 68, 100, 0.1)
+        Dim Shown As String = Nothing
+        Dialogs.Answer(Of PipeForm)(Sub(f)
+                                        f.CMB_Geometry.SelectedIndex = f.CMB_Geometry.AFTListGetIndex(PipeGeomEnum.pipeGeomHelical)
+                                        Change_ComboBox_ListIndex(f.CMB_NonCylinder1Units, "inches", False, False, False)
+                                        f.TXT_NonCylinder1.Text = "6"
+                                        Change_ComboBox_ListIndex(f.CMB_InnerDiameterUnits, "inches", False, False, False)
+                                        f.TXT_InnerDiameter.Text = "2"
+                                        Change_ComboBox_ListIndex(f.CMB_InnerDiameterUnits, "feet", False, False, False)
+                                        Shown = f.TXT_InnerDiameter.Text
+                                        f.BTN_Cancel.PerformClick()
+                                    End Sub)
+        FORMWorkspace.WorkspacePipeIndex = 1
+        OpenSpecWindow()
+        Assert.Empty(Dialogs.Messages)
+        Assert.InRange(CSng(Shown), 0.16666!, 0.16668!)
     End Sub
 
 End Class
