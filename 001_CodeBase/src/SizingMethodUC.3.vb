@@ -29,11 +29,13 @@ Partial Public Class SizingMethodUC
 
         ' The defaults overwrite the global data and are pushed through the GUI, then captured in
         ' DefaultData before the snapshot is restored.
+        LoadFlag = True
         LoadOptControlDefaults(OptimizationData, True, False, False)
 
         'save modified data
         Load_OptimizationData()
         DefaultData.CopyMeFrom(OptimizationData)
+        LoadFlag = False
 
         'Now restore original data for not modified items
         OptimizationData.CopyMeFrom(OptData)
