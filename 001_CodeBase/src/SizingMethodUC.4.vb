@@ -226,11 +226,13 @@ Partial Public Class SizingMethodUC
 			OptimizationData.DOTCtrlData(14).ParamVal = CommonNumbers.CLong(CMB_DiscretesAroundPenalty.Text, False)
 		End If
 	End Sub
-	Private Sub CMB_GANumDiscreteAboveOptimum_Leave(sender As Object, e As EventArgs) Handles CMB_GANumDiscreteAboveOptimum.Leave
-		LBL_Description.Text = "Description:"
+	Private Sub CMB_GANumDiscreteAboveOptimum_Enter(sender As Object, e As EventArgs) Handles CMB_GANumDiscreteAboveOptimum.Enter
 		Dim SelectCntl As Control
 		SelectCntl = CType(sender, Control)
 		UpdateDescription(CommonNumbers.CInteger(CStr(SelectCntl.Tag), False), 1)
+	End Sub
+	Private Sub CMB_GANumDiscreteAboveOptimum_Leave(sender As Object, e As EventArgs) Handles CMB_GANumDiscreteAboveOptimum.Leave
+		LBL_Description.Text = "Description:"
 	End Sub
 	Private Sub CMB_GANumDiscreteAboveOptimum_SelectedIndexChanged(sender As Object, e As EventArgs) Handles CMB_GANumDiscreteAboveOptimum.SelectedIndexChanged
 		If Not LoadFlag Then
@@ -281,8 +283,14 @@ Partial Public Class SizingMethodUC
 		UpdateDescription(CommonNumbers.CInteger(CStr(SelectCntl.Tag), False), 0)
 	End Sub
 	Private Sub TXT_ActiveConstraintTol_Leave(sender As Object, e As EventArgs) Handles TXT_ActiveConstraintTol.Leave
+		Dim Reform As Boolean = False
 		LBL_Description.Text = "Description:"
-		OptimizationData.DOTCtrlData(5).ParamVal = CommonNumbers.CDouble(TXT_ActiveConstraintTol.Text, False, False)
+		CommonControls.CheckParameterMagnitude(TXT_ActiveConstraintTol, OptimizationData.DOTCtrlData(CInt(TXT_ActiveConstraintTol.Tag)).ParamName, 0.0#, 0, 0.0#, 2, Reform, True)
+		If Not Reform Then
+			OptimizationData.DOTCtrlData(5).ParamVal = CommonNumbers.CDouble(TXT_ActiveConstraintTol.Text, False, False)
+		Else
+			TXT_ActiveConstraintTol.Focus()
+		End If
 	End Sub
 	Private Sub TXT_ConsecutiveIterations_Enter(sender As Object, e As EventArgs) Handles TXT_ConsecutiveIterations.Enter
 		Dim SelectCntl As Control
