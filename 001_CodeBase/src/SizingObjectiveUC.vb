@@ -82,9 +82,8 @@ Public Class SizingObjectiveUC
                 HaveInstall = False
                 HaveMaintenance = False
                 HaveEnergy = False
-                ' ObjectiveCostType is indexed from 1 to NumObjectiveCostTypes. Only the objective
-                ' list is scanned, so types held only in InfoOnlyCostTypes do not tick their boxes
-                ' here.
+                ' ObjectiveCostType is indexed from 1 to NumObjectiveCostTypes. Types held in
+                ' InfoOnlyCostTypes also tick their boxes here.
                 For CostIndex = 1 To Optimization.OptimizationData.NumObjectiveCostTypes
                     Select Case Optimization.OptimizationData.ObjectiveCostType(CostIndex)
                         Case optobjCostTypeEnum.optobjCostTypeMaterial
@@ -97,6 +96,14 @@ Public Class SizingObjectiveUC
                             HaveEnergy = True
                     End Select
                 Next CostIndex
+                For Each CostType In Optimization.OptimizationData.InfoOnlyCostTypes
+                    Select Case CostType
+                        Case optobjCostTypeEnum.optobjCostTypeMaintenance
+                            HaveMaintenance = True
+                        Case optobjCostTypeEnum.optobjCostTypeOperation
+                            HaveEnergy = True
+                    End Select
+                Next CostType
 
                 Me.CHK_MaterialCost.Checked = HaveMaterial
                 Me.CHK_InstallationCost.Checked = HaveInstall
@@ -493,9 +500,11 @@ Public Class SizingObjectiveUC
         If OPT_Obj_Monetary.Checked Then
 
             Me.FRM_CostSettings.Visible = True
+            Me.FRM_CostSettings.Enabled = True
             ' If Initial Cost was already checked, its handler does not fire, so CostSettingType
-            ' and the cost lists are left as they were.
+            ' is left as it was; the cost lists are rebuilt from the boxes below.
             Me.OPT_CostType_Initial.Checked = True
+            Call UpdateMonetaryObjectiveCostTypes()
 
             Optimization.OptimizationData.ObjectiveCategory = optobjCategoryEnum.optobjCatMonetary
 
