@@ -89,6 +89,7 @@ Partial Friend Class SizingObjective_UC
                 FRM_InitialCostLimit.AFTChecked = True
                 TXT_MaxInitialCost.Text = ToSTR(.MaxInitialCost)
             Else
+                FRM_InitialCostLimit.AFTChecked = False
                 LBL_MaxInitialCost.Enabled = False
                 CMB_MaxInitialCostUnits.Enabled = False
                 TXT_MaxInitialCost.Enabled = False
