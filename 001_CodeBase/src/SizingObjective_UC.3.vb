@@ -530,7 +530,7 @@ Partial Friend Class SizingObjective_UC
         FORMSizingPanel.SetModelSaveFlag()
 
         If IsNumeric(TXT_EnergyCost.Text) Then
-            UpdateSizingPeriodData()
+            UpdateEnergyCostData()
         End If
 
         ToggleHighlightTwice()
