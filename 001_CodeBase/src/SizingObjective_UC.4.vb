@@ -46,9 +46,9 @@ Partial Friend Class SizingObjective_UC
             ' Hatched columns cannot be picked. With no sizing only column 3 responds, and with
             ' cost report only columns 2 and 3 respond.
             If OPT_NoSizing.Checked Then
-                If mouseCol < 3 Then Exit Sub
+                If mouseCol < 3 Then StatusUpdateQueued = False : Exit Sub
             ElseIf OPT_CostReport.Checked Then
-                If mouseCol < 2 Then Exit Sub
+                If mouseCol < 2 Then StatusUpdateQueued = False : Exit Sub
             End If
             ' Each row behaves as a radio group across columns 1 to 3. The clicked cell is checked
             ' and every other checked cell in that row is cleared.
