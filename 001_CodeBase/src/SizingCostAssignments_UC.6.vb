@@ -238,7 +238,11 @@ Partial Friend Class SizingCostAssignments_UC
     Private Sub timer_tick()
         ' Alpha is LockShowDelay / LockDelayMax * 255, rounded down. With LockDelayMax at 20, the
         ' first tick gives 255, ten left gives 127 and one left gives 12.
-        PIC_LockMouseIcon.Image = GetTranslucentImageFromBitmap(My.Resources.Sizing_16x16_Locked, CInt(Math.Floor(LockShowDelay / LockDelayMax * 255)))
+        Dim lockBitmap As Bitmap = My.Resources.Sizing_16x16_Locked
+        Dim oldImage As Image = PIC_LockMouseIcon.Image
+        PIC_LockMouseIcon.Image = GetTranslucentImageFromBitmap(lockBitmap, CInt(Math.Floor(LockShowDelay / LockDelayMax * 255)))
+        lockBitmap.Dispose()
+        If oldImage IsNot Nothing Then oldImage.Dispose()
         LockShowDelay -= 1
         ' The icon is hidden once the count reaches zero, after the last translucent frame.
         If LockShowDelay = 0 Then

@@ -153,7 +153,9 @@ Partial Class SizingCostDatabase_UC
         ' "/" is floating-point, so alpha = delay / max * 255, floored. With delay 10 and max 20
         ' that gives 127.
         Dim oldImage As System.Drawing.Image = PIC_LockMouseIcon.Image
-        PIC_LockMouseIcon.Image = GetTranslucentImageFromBitmap(My.Resources.Sizing_16x16_Locked, CInt(Math.Floor(LockShowDelay / LockDelayMax * 255)))
+        Dim lockBitmap As System.Drawing.Bitmap = My.Resources.Sizing_16x16_Locked
+        PIC_LockMouseIcon.Image = GetTranslucentImageFromBitmap(lockBitmap, CInt(Math.Floor(LockShowDelay / LockDelayMax * 255)))
+        lockBitmap.Dispose()
         If oldImage IsNot Nothing Then oldImage.Dispose()
         ' The decrement comes after drawing, so the last frame drawn is at delay 1. At 0 the icon
         ' is hidden instead of drawn at zero alpha.

@@ -93,7 +93,11 @@ Partial Friend Class SizingObjective_UC
 
         ' Alpha scales with the ticks left, for example 10 of 20 gives Floor(127.5) = 127. The
         ' image is built before the decrement, so the first frame uses the full starting count.
-        PIC_LockMouseIcon.Image = GetTranslucentImageFromBitmap(My.Resources.Sizing_16x16_Locked, CInt(Math.Floor(LockShowDelay / LockDelayMax * 255)))
+        Dim lockBitmap As Bitmap = My.Resources.Sizing_16x16_Locked
+        Dim oldImage As Image = PIC_LockMouseIcon.Image
+        PIC_LockMouseIcon.Image = GetTranslucentImageFromBitmap(lockBitmap, CInt(Math.Floor(LockShowDelay / LockDelayMax * 255)))
+        lockBitmap.Dispose()
+        If oldImage IsNot Nothing Then oldImage.Dispose()
         LockShowDelay -= 1
 
         ' The timer stops once the count reaches zero, so the faintest frame drawn is the one for
