@@ -54,9 +54,8 @@ Partial Friend Class SolutionControlForm
 		
 		Dim Message As String
 		' Only values strictly between 0 and 0.009999 prompt, e.g. 0.005. Zero and values of 0.01
-		' or more go straight to the magnitude check. The text must convert with CSingle, which
-		' throws on text that is not a number.
-		If CSingle(With_1.Text) > 0 And CSingle(With_1.Text) < 0.009999 Then
+		' or more go straight to the magnitude check, as does text that is not a number.
+		If IsNumeric(With_1.Text) AndAlso (CSingle(With_1.Text) > 0 And CSingle(With_1.Text) < 0.009999) Then
 			Message = "The Flow Rate Relaxation of " & With_1.TEXT & " is less than the recommended minimum value of 0.01."
 			Message = Message & " Are you sure you want to use " & With_1.TEXT & "?"
 			Response = MsgBox(Message, MsgBoxStyle.Question + MsgBoxStyle.YesNo, AFTAppName)
@@ -88,7 +87,7 @@ Partial Friend Class SolutionControlForm
 		Dim Message As String
 		' Any value but exactly 0.5 or 1 prompts, even an in-range one such as 0.75. "0.50" and
 		' "1.0" convert to the same Single and pass without a prompt.
-		If CSingle(With_1.Text) <> 0.5 And CSingle(With_1.Text) <> 1 Then
+		If IsNumeric(With_1.Text) AndAlso (CSingle(With_1.Text) <> 0.5 And CSingle(With_1.Text) <> 1) Then
 			Message = "The Pressure Relaxation of " & With_1.TEXT & " is not equal to either of the two recommended values of 0.5 or 1."
 			Message = Message & " This will likely cause the model to not converge."
 			Message = Message & " Are you sure you want to use " & With_1.TEXT & "?"
