@@ -558,6 +558,7 @@ Partial Friend Class SprayForm
 		End If
 		OptimizeDia = New GeneralJunctionOptimizationForm
 		OptimizeDia.ShowDialog(Me)
+		OptimizeDia.Dispose()
 		
 		'save constraint names
 		With LST_Constraints 'don't want them lost
