@@ -62,14 +62,14 @@ Partial Friend Class SprayForm
 				GraphicsChange = True
 			End If
 
+			' A size change forces a redraw only when the junction is selected.
+			If FormJctObj.ImageSize <> .ImageSize And .Selected = True Then
+				GraphicsChange = True
+			End If
+
 			.CopyMeFrom(FormJctObj, 2)
 
 		End With
-
-		' A size change forces a redraw only when the junction is selected.
-		If FormJctObj.ImageSize <> JctObj(CurrentJctIndex).ImageSize And JctObj(CurrentJctIndex).Selected = True Then
-			GraphicsChange = True
-		End If
 
 		If FormUsage = specwinUsageEnum.specwinUsageNormal Then
 			DoFinalJctSpecXfer(CurrentJctIndex)
@@ -570,7 +570,7 @@ Partial Friend Class SprayForm
 
 	''' <summary>
 	''' Returns True as soon as any column width differs from GridWidth, the header row is not 450
-	''' high, or another row is not 285. GridWidth needs entries up to index .Cols.
+	''' high, or another row is not 285. GridWidth needs entries up to index .Cols - 1.
 	''' </summary>
 	Private Function GridResize()
 		Dim I As Integer
@@ -580,7 +580,7 @@ Partial Friend Class SprayForm
 		With GRD_PipeData
 			GridResize = False
 
-			For I = 0 To .Cols
+			For I = 0 To .Cols - 1
 				If .ColWidth(I) <> GridWidth(I) Then
 					GridResize = True
 					Exit Function

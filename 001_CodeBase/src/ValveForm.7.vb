@@ -333,10 +333,9 @@ Partial Friend Class ValveForm
             End If
             ' This is compared before the copy. Afterwards both objects would hold the same flag.
             If FormJctObj.JValve(0).YDataVaries(1) <> .JValve(0).YDataVaries(1) Then GraphicsChange = True
+            If FormJctObj.ImageSize <> .ImageSize And .Selected Then GraphicsChange = True
             Call .CopyMeFrom(FormJctObj, 2)
         End With
-
-        If FormJctObj.ImageSize <> JctObj(CurrentJctIndex).ImageSize And JctObj(CurrentJctIndex).Selected Then GraphicsChange = True
 
         If FormUsage = specwinUsageEnum.specwinUsageNormal Then
             Call DoFinalJctSpecXfer(CurrentJctIndex)
