@@ -144,6 +144,7 @@ Partial Friend Class SprayForm
                 bChanged = Change_ComboBox_ListIndex(Me.CMB_FlowAreaUnits, .FlowAreaUnits, False, False, False)
                 Me.TXT_FlowArea.Text = ToSTR(.FlowArea)
             End If
+            Me.TXT_RestrictedArea.Text = ""
             If UnitsExist(.RestrictedAreaUnits) Then
                 bChanged = Change_ComboBox_ListIndex(Me.CMB_RestrictedAreaUnits, .RestrictedAreaUnits, False, False, False)
                 Me.TXT_RestrictedArea.Text = ToSTR(.RestrictedArea)
@@ -178,7 +179,6 @@ Partial Friend Class SprayForm
                         If PipeIndex = 0 Then
                             .set_TextMatrix(i, 2, "0")
                             .set_TextMatrix(i, 3, "0")
-                            GRD_PipeData.Text = "0"
                         Else
                             ' Stored K values that are zero or negative are shown as "0".
                             If FormJctObj.JSpray.K_In(i) > 0 Then
