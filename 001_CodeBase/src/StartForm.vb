@@ -547,7 +547,7 @@ Friend Class StartForm
 
         ' This is outside the Try, so the main window is re-enabled even when a step after its
         ' creation threw and the error was shown in a message box.
-        FORMMDI.SetAppEnabled(True)
+        If FORMMDI IsNot Nothing Then FORMMDI.SetAppEnabled(True)
         Exit Sub
 
 BMP_Prob:
