@@ -786,7 +786,6 @@ Friend Class Start_Form
                                         SetUpCustomFluidData(StartupControlForm.FastTrackOptions.WorkingFluidName, DemoLib, 0, ErrNumber)
                                         If ErrNumber = 0 Then FastTrackWorkingFluidFlag = True
                                     End If
-                                    FastTrackWorkingFluidFlag = True
                                 ElseIf StartupControlForm.FastTrackOptions.WorkingFluidOption = 2 Then
                                     'Recent Palette
                                     FastTrackWorkingFluidIndex = CInteger(CStr(StartupControlForm.FastTrackOptions.WorkingFluidIndex))
@@ -851,7 +850,6 @@ Friend Class Start_Form
                     Else
                         ChangeMenus(0)
                     End If
-                    ChangeMenus()
                 End If
 
                 If GeneralDebugFlag = gendebugEnum.gendebugStatup Then
@@ -1124,6 +1122,7 @@ Friend Class Start_Form
             strINISectionString = "ShowNameNumber"
             'Returning output
             GetInputLine(strINISectionString, lngParamID, strParamValue, strParamName)
+            FileClose(lngFileHandle)
             ' A positive ID is treated as "key found". Otherwise the method returns and leaves the
             ' current label preferences unchanged.
             If lngParamID > 0 Then
@@ -1132,6 +1131,7 @@ Friend Class Start_Form
                 Return
             End If
         Else
+            FileClose(lngFileHandle)
             Return
         End If
 
