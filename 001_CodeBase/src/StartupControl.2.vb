@@ -159,8 +159,10 @@ Partial Public Class StartupControl
    End Sub
 
    Private Sub StartupControl_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
-      If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Escape Then
+      If e.KeyCode = Keys.Enter Then
          BTN_BuildModel.PerformClick()
+      ElseIf e.KeyCode = Keys.Escape Then
+         BTN_GoToWorkspace_Click(BTN_GoToWorkspace, EventArgs.Empty)
       End If
    End Sub
    Private Sub StartupControl_Load(sender As Object, e As EventArgs) Handles MyBase.Load
