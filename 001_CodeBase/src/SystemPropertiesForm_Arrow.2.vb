@@ -16,6 +16,7 @@ Partial Friend Class SystemPropertiesForm_Arrow
 		
 		' ProjectFluid is used from index 1, so sizing it to 1 leaves exactly one usable entry.
 		ReDim SystemData.ProjectFluid(1)
+		SystemData.NumberOfProjectFluids = 0
 		SystemData.ProjectFluid(1) = New CFluid
 		SystemData.DatabaseSource = DatabaseSourceEnum.AFTFluidDatabase
 		SystemData.StateModel = StateModelEnum.StateModelRedlichKwong
@@ -484,7 +485,7 @@ Partial Friend Class SystemPropertiesForm_Arrow
 					tempbool = False
 					Do While Not tempbool
 						
-						Dim MyName As NameForm = New NameForm
+						Using MyName As NameForm = New NameForm
 						MyName.Text = "Fluid Name"
 						MyName.TXT_Name.Text = SaveName & "_1"
 						Dim tempdialogresult As System.Windows.Forms.DialogResult = MyName.ShowDialog
@@ -496,6 +497,7 @@ Partial Friend Class SystemPropertiesForm_Arrow
 						Else
 							Exit Sub
 						End If
+						End Using
 					Loop 
 				End If
 				
