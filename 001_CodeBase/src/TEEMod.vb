@@ -58,7 +58,7 @@ Module TEEMod
  Public Function A_Tee(ByRef FlowRatio As Single, ByRef AreaRatio As Single) As Single
     If AreaRatio <= 0.35 Then
       A_Tee = 1
-    ElseIf AreaRatio > 0.35 And FlowRatio <= 0.4 Then
+    ElseIf AreaRatio > 0.35 And FlowRatio <= 0.4! Then
       A_Tee = 0.9 * (1 - FlowRatio)
     Else
       A_Tee = 0.55
@@ -71,11 +71,11 @@ Module TEEMod
   ''' FlowRatio 0.5 gives 1.0 - 0.3 = 0.7.
   ''' </summary>
   Public Function APrime(ByRef FlowRatio As Single, ByRef AreaRatio As Single, ByRef Angle As Single) As Single
-    If AreaRatio <= 0.35 And FlowRatio <= 0.4 Then
+    If AreaRatio <= 0.35 And FlowRatio <= 0.4! Then
       APrime = 1.1 - 0.7 * FlowRatio
-    ElseIf AreaRatio <= 0.35 And FlowRatio > 0.4 Then
+    ElseIf AreaRatio <= 0.35 And FlowRatio > 0.4! Then
       APrime = 0.85
-    ElseIf AreaRatio > 0.35 And FlowRatio <= 0.6 Then
+    ElseIf AreaRatio > 0.35 And FlowRatio <= 0.6! Then
       APrime = 1.0 - 0.6 * FlowRatio
     Else
       APrime = 0.6
@@ -748,9 +748,9 @@ Module TEEMod
   ''' 0.3 * 0.6 = 0.18. AreaRatio of 0.4 or less always gives 0.4.
   ''' </summary>
   Public Function TAU(ByRef FlowRatio As Single, ByRef AreaRatio As Single) As Single
-    If AreaRatio <= 0.4 Then
+    If AreaRatio <= 0.4! Then
       TAU = 0.4
-    ElseIf AreaRatio > 0.4 And FlowRatio <= 0.5 Then
+    ElseIf AreaRatio > 0.4! And FlowRatio <= 0.5 Then
       TAU = 2.0! * (2.0! * FlowRatio - 1)
     Else
       TAU = 0.3 * (2.0! * FlowRatio - 1)
