@@ -11,7 +11,9 @@ Class TSRenderer
         'Change this to change buttons whose MouseOverBackground is changed
         If Not Btn Is Nothing And Btn.Name.StartsWith("tbc") Then
             Dim r As New Rectangle(Point.Empty, e.Item.Size)
-            e.Graphics.FillRectangle(New SolidBrush(Btn.BackColor), r)
+            Using br As New SolidBrush(Btn.BackColor)
+                e.Graphics.FillRectangle(br, r)
+            End Using
         Else
             MyBase.OnRenderButtonBackground(e)
         End If
