@@ -163,7 +163,7 @@ Partial Friend Class TankForm
 			Else
 				With GRD_PipeData
 
-                    For Point = 1 To .Rows - 1
+                    For Point = 1 To NumberOfPipes
                         ' The sign of PipeNumber carries the flow direction: positive is In,
                         ' negative is Out. The grid row data and text hold the absolute pipe
                         ' number.
