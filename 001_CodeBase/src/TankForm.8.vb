@@ -326,7 +326,7 @@ Partial Class TankForm
                 s = s & "cause previously entered pipe " & MeasureTxt & " information to be lost" & vbCrLf & vbCrLf
 
                 For ipipe = 1 To JctObj(CurrentJctIndex).NumberOfPipes
-                    If GRD_PipeData.Item(1, 6) = "" Then Exit For
+                    If GRD_PipeData.Item(ipipe, 6) = "" Then Exit For
 
                     s = s & vbTab & "Pipe " & ipipe & " " & MeasureTxt & " = " _
                         & GRD_PipeData.Item(ipipe, 6) & " " & CMB_PipeDepthUnits.Text & vbCrLf
