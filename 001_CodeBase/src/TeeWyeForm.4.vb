@@ -506,7 +506,7 @@ Partial Friend Class TeeWyeForm
 		Dim PipeTag As Integer
 		' Drops the leading "P" to get the pipe number. A result of 0 means there is no pipe to
 		' jump to.
-		PipeTag = CInteger(VB.Right(CMB_Pipes_a.Text, Len(CMB_Pipes_a.Text) - 1), False)
+		PipeTag = CInteger(Mid(CMB_Pipes_a.Text, 2), False)
 		If PipeTag = 0 Then Exit Sub
 		JumpToPipeIndex = PipeIndexFromTag(PipeTag)
 		BTN_Jump_Click(BTN_Jump, New System.EventArgs())
@@ -514,7 +514,7 @@ Partial Friend Class TeeWyeForm
 	
 	Private Sub LBL_Pipes_b_DoubleClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles LBL_Pipes_b.DoubleClick
 		Dim PipeTag As Integer
-		PipeTag = CInteger(VB.Right(CMB_Pipes_b.Text, Len(CMB_Pipes_b.Text) - 1), False)
+		PipeTag = CInteger(Mid(CMB_Pipes_b.Text, 2), False)
 		If PipeTag = 0 Then Exit Sub
 		JumpToPipeIndex = PipeIndexFromTag(PipeTag)
 		BTN_Jump_Click(BTN_Jump, New System.EventArgs())
@@ -522,7 +522,7 @@ Partial Friend Class TeeWyeForm
 	
 	Private Sub LBL_Pipes_c_DoubleClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles LBL_Pipes_c.DoubleClick
 		Dim PipeTag As Integer
-		PipeTag = CInteger(VB.Right(CMB_Pipes_c.Text, Len(CMB_Pipes_c.Text) - 1), False)
+		PipeTag = CInteger(Mid(CMB_Pipes_c.Text, 2), False)
 		If PipeTag = 0 Then Exit Sub
 		JumpToPipeIndex = PipeIndexFromTag(PipeTag)
 		BTN_Jump_Click(BTN_Jump, New System.EventArgs())
@@ -652,7 +652,7 @@ Partial Friend Class TeeWyeForm
 	Private Sub LBL_Pipes_a_MouseDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles LBL_Pipes_a.MouseDown
 		If eventArgs.Button = System.Windows.Forms.MouseButtons.Right Then
 			Try
-				globalToolTipShow(objtypesEnum.objtypePipe, CInt(CMB_Pipes_a.Text), LBL_Pipes_a, PopUpConstants.popupSelectData, False)
+				globalToolTipShow(objtypesEnum.objtypePipe, CInt(Mid(CMB_Pipes_a.Text, 2)), LBL_Pipes_a, PopUpConstants.popupSelectData, False)
 			Catch exc As Exception
 			End Try
 		End If
@@ -667,7 +667,7 @@ Partial Friend Class TeeWyeForm
 	Private Sub LBL_Pipes_b_MouseDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles LBL_Pipes_b.MouseDown
 		If eventArgs.Button = System.Windows.Forms.MouseButtons.Right Then
 			Try
-				Call globalToolTipShow(objtypesEnum.objtypePipe, CInt(CMB_Pipes_b.Text), LBL_Pipes_b, PopUpConstants.popupSelectData, False)
+				Call globalToolTipShow(objtypesEnum.objtypePipe, CInt(Mid(CMB_Pipes_b.Text, 2)), LBL_Pipes_b, PopUpConstants.popupSelectData, False)
 			Catch exc As Exception
 			End Try
 		End If

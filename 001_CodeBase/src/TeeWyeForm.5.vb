@@ -20,9 +20,9 @@ Partial Friend Class TeeWyeForm
 		'UPGRADE_WARNING: System.Windows.Forms.MouseEventArgs event argument e has a new behavior. Click for more: 'ms-help://MS.VSCC.v80/dv_commoner/local/redirect.htm?keyword="42FE4BB3-BFE8-4124-AF8D-62A3EC689CF1"'
 		If e.Button = System.Windows.Forms.MouseButtons.Right Then
 			Try 
-				' CInt throws on empty or non-numeric combo text. The exception is swallowed, so
-				' no tooltip shows. The right mouse up handler hides the tooltip again.
-				globalToolTipShow(COMPDATA.objtypesEnum.objtypePipe, CInt(CMB_Pipes_c.Text), LBL_Pipes_c, PopUpConstants.popupSelectData, False)
+				' The leading "P" is dropped. CInt throws on an empty combo. The exception is
+				' swallowed, so no tooltip shows. The right mouse up handler hides the tooltip again.
+				globalToolTipShow(COMPDATA.objtypesEnum.objtypePipe, CInt(Mid(CMB_Pipes_c.Text, 2)), LBL_Pipes_c, PopUpConstants.popupSelectData, False)
 			Catch ex As System.Exception
 			End Try
 		End If
