@@ -49,7 +49,7 @@ Class TempPipe
         If Visible Then
             MyBase.Paint(g, view)
 
-            Dim br As New System.Drawing.SolidBrush(Me.PenColor)
+            Using br As New System.Drawing.SolidBrush(Me.PenColor)
 
             Dim rect As RectangleF
             Dim p As PointF
@@ -74,6 +74,7 @@ Class TempPipe
                     End If
                 End If
             Next
+            End Using
         End If
     End Sub
 
@@ -161,8 +162,9 @@ Class TempJct
 
             If Selected = True Then
                 Dim aR As RectangleF = Me.Bounds
-                Dim aPen As New Pen(view.PrimarySelectionColor)
-                g.DrawRectangle(aPen, aR.X, aR.Y, aR.Width, aR.Height)
+                Using aPen As New Pen(view.PrimarySelectionColor)
+                    g.DrawRectangle(aPen, aR.X, aR.Y, aR.Width, aR.Height)
+                End Using
             End If
         End If
     End Sub
