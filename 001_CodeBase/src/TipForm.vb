@@ -31,6 +31,7 @@ Friend Class TipForm
 		Dim FNum As Integer
 		Dim TipText As String
 		
+		If tipfilepath = "None" Then Exit Function
 		FNum = FreeFile
 		FileOpen(FNum, tipfilepath, OpenMode.Input, OpenAccess.Default, OpenShare.Shared)
 		
