@@ -105,7 +105,7 @@ Friend Class TransEventManager_Form
         EventMultiCondition_UCTree.ReloadMultiConditionEvents(0)
 
         If LST_SimpleEvents.Items.Count > 0 Then
-            LST_SimpleEvents.SelectedIndex = LST_SimpleEvents.Items.Count - 1
+            If LST_SimpleEvents.SelectedIndex < 0 Then LST_SimpleEvents.SelectedIndex = LST_SimpleEvents.Items.Count - 1
             LST_SimpleEvents_SelectedIndexChanged(Nothing, Nothing)
         End If
         EventMultiCondition_UCTree.CheckIcons(EventMultiCondition_UCTree.tvw_Events.FocusedNode)
@@ -308,7 +308,11 @@ Friend Class TransEventManager_Form
     End Sub
 
     Private Sub HideSelectedSimpleEventFrame()
-        If FRM_SelectedSimpleEvent.Controls.Count > 1 Then FRM_SelectedSimpleEvent.Controls.RemoveAt(1)
+        If FRM_SelectedSimpleEvent.Controls.Count > 1 Then
+            Dim oldCtl As Control = FRM_SelectedSimpleEvent.Controls(1)
+            FRM_SelectedSimpleEvent.Controls.RemoveAt(1)
+            oldCtl.Dispose()
+        End If
         FRM_SelectedSimpleEvent.Enabled = False
     End Sub
 
@@ -317,7 +321,13 @@ Friend Class TransEventManager_Form
 
     Private Sub LoadSelectedSimpleEvent(SelectedEvent As TransientEventSimple)
         FRM_SelectedSimpleEvent.Enabled = True
-        If FRM_SelectedSimpleEvent.Controls.Count > 1 Then FRM_SelectedSimpleEvent.Controls.RemoveAt(1)
+        If FRM_SelectedSimpleEvent.Controls.Count > 1 Then
+            Dim oldCtl As Control = FRM_SelectedSimpleEvent.Controls(1)
+            FRM_SelectedSimpleEvent.Controls.RemoveAt(1)
+            Dim oldUC As TransEvent_UC = TryCast(oldCtl, TransEvent_UC)
+            If oldUC IsNot Nothing Then RemoveHandler oldUC.Changed, AddressOf SimpleEventChanged
+            oldCtl.Dispose()
+        End If
 
         Dim xUC As New TransEvent_UC(SelectedEvent)
         AddHandler xUC.Changed, AddressOf SimpleEventChanged
@@ -411,6 +421,7 @@ Friend Class TransEventManager_Form
                 Dropvar = True
             End If
         Loop Until Dropvar = True
+        GT.Dispose()
     End Sub
 
     Private Sub BTN_DeleteMultiConditionEvent_Click(sender As Object, e As EventArgs) Handles BTN_DeleteMultiConditionEvent.Click
@@ -510,6 +521,7 @@ Friend Class TransEventManager_Form
                 Dropvar = True
             End If
         Loop Until Dropvar = True
+        GT.Dispose()
     End Sub
 
     Private Sub BTN_DupeMultiEvent_Click(sender As Object, e As EventArgs) Handles BTN_DupeMultiEvent.Click
@@ -533,6 +545,7 @@ Friend Class TransEventManager_Form
                 Dropvar = True
             End If
         Loop Until Dropvar = True
+        GT.Dispose()
     End Sub
 
     Private Sub BTN_Help_Click(sender As Object, e As EventArgs) Handles BTN_Help.Click
