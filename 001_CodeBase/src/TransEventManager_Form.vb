@@ -85,7 +85,7 @@ Friend Class TransEventManager_Form
         Dim multinode As DevExpress.XtraTreeList.Nodes.TreeListNode = EventMultiCondition_UCTree.AddMultiConditionEvent(NewEvent)
         ' Each sub-event key of the new event also gets a child node under the new tree node.
         For Each subeventindex As String In NewEvent.Events
-            EventMultiCondition_UCTree.AddSimpleEvent(multinode, subeventindex)
+            EventMultiCondition_UCTree.AddSimpleEvent(multinode, If(subeventindex = "", "X000", subeventindex))
         Next
     End Sub
 

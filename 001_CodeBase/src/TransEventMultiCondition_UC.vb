@@ -445,7 +445,7 @@ Friend Class TransEventMultiCondition_UC
             Dim MultiNode As TreeListNode = AddMultiConditionEvent(TransientEventMultiConditionListLocal(e))
 
             For Each L As String In TransientEventMultiConditionListLocal(e).Events
-                AddSimpleEvent(MultiNode, L)
+                AddSimpleEvent(MultiNode, If(L = "", "X000", L))
             Next
 
         Next
@@ -581,7 +581,7 @@ Friend Class TransEventMultiCondition_UC
 
             Case DrawItemState.Selected, DrawItemState.HotLight
 
-                e.Graphics.FillRectangle(New SolidBrush(SystemColors.Highlight), e.Bounds)
+                e.Graphics.FillRectangle(SystemBrushes.Highlight, e.Bounds)
                 e.Graphics.DrawImage(img, e.Bounds.Location)
 
                 e.Graphics.DrawString(e.Item.ToString, Font, Brushes.White, CType(r, RectangleF))
@@ -609,15 +609,15 @@ Friend Class TransEventMultiCondition_UC
                 Select Case e.Item.ToString()
                     Case "AND"
                         img = My.Resources.AFT_OPAND
-                        e.Graphics.FillRectangle(New SolidBrush(SystemColors.Highlight), e.Bounds)
+                        e.Graphics.FillRectangle(SystemBrushes.Highlight, e.Bounds)
                         e.Graphics.DrawImage(img, e.Bounds.Location)
                     Case "OR"
                         img = My.Resources.AFT_OPOR
-                        e.Graphics.FillRectangle(New SolidBrush(SystemColors.Highlight), e.Bounds)
+                        e.Graphics.FillRectangle(SystemBrushes.Highlight, e.Bounds)
                         e.Graphics.DrawImage(img, e.Bounds.Location)
                     Case "NOT"
                         img = My.Resources.AFT_OPNOT
-                        e.Graphics.FillRectangle(New SolidBrush(SystemColors.Highlight), e.Bounds)
+                        e.Graphics.FillRectangle(SystemBrushes.Highlight, e.Bounds)
                         e.Graphics.DrawImage(img, e.Bounds.Location)
                 End Select
 
