@@ -99,10 +99,10 @@ Partial Friend Class TransferEPA_Form
                 JctString(Count) = JctString(Count).Trim
               Next
               If HasAlphaCharacters(JctString(0)) Then
-                ' When the last field has more than two characters, its first character is dropped
+                ' When the last field is a comment of more than two characters, its ";" is dropped
                 ' and the rest becomes the name, so ";Hill" gives "Hill". Otherwise the name is
                 ' "Branch " plus the ID.
-                If JctString(JctString.Length - 1).Length > 2 Then
+                If JctString(JctString.Length - 1).Length > 2 AndAlso JctString(JctString.Length - 1).StartsWith(";") Then
                   JctName = JctString(JctString.Length - 1).Substring(1, JctString(JctString.Length - 1).Length - 1)
                 Else
                   JctName = "Branch " & JctString(0)
@@ -112,7 +112,7 @@ Partial Friend Class TransferEPA_Form
                 ' in the model.
                 newJcts.AddJct(JctName, ItemNumber, JctString(1), JctString(2), 0, JctString(0))
               Else
-                If JctString(JctString.Length - 1).Length > 2 Then
+                If JctString(JctString.Length - 1).Length > 2 AndAlso JctString(JctString.Length - 1).StartsWith(";") Then
                   JctName = JctString(JctString.Length - 1).Substring(1, JctString(JctString.Length - 1).Length - 1)
                 Else
                   JctName = "Branch " & JctString(0)
@@ -157,7 +157,7 @@ Partial Friend Class TransferEPA_Form
               JctID = ""
               ' The eighth field is optional and is passed as empty when absent.
               If JctString.Length > 7 Then
-                If JctString(7) <> "" Then JctID = JctString(7)
+                If JctString(7) <> "" AndAlso Not JctString(7).StartsWith(";") Then JctID = JctString(7)
               End If
               If Not HasAlphaCharacters(JctString(0)) Then
                 newJcts.AddTank(JctString(0), JctString(1), JctString(2), JctString(3), JctString(4), JctString(5), JctString(6), JctID)
@@ -234,6 +234,7 @@ Partial Friend Class TransferEPA_Form
                   Case "OPEN" : PipeStatus = EPA_PipeStatus.OPEN
                   Case "CLOSED" : PipeStatus = EPA_PipeStatus.CLOSED
                   Case "CV" : PipeStatus = EPA_PipeStatus.CV
+                  Case Else : PipeStatus = EPA_PipeStatus.OPEN
                 End Select
               Else
                 PipeStatus = EPA_PipeStatus.OPEN 'Default, no INITSTATUS set.
@@ -340,7 +341,7 @@ Partial Friend Class TransferEPA_Form
                 line = line.Remove(0, 1)
                 JctString = line.Split(delim, StringSplitOptions.RemoveEmptyEntries)
                 If JctString(0).ToUpper = "ID" Then
-                  If JctString.Length > 1 Then
+                  If JctString.Length > 2 Then
                     CurveName = JctString(1)
                     CurveID = JctString(2)
                   Else
@@ -406,9 +407,13 @@ Partial Friend Class TransferEPA_Form
               For Count = 0 To JctString.Length - 1
                 JctString(Count) = JctString(Count).Trim
               Next
-              ' The key is matched without regard to case, and its value is stored as the second
-              ' field's text.
+              ' The key is matched without regard to case, and its value is stored as the text of
+              ' the field after the key.
               Dim Times As String = JctString(0).ToUpper
+              If JctString.Length > 2 AndAlso (Times = "HYDRAULIC" OrElse Times = "QUALITY" OrElse Times = "PATTERN" OrElse Times = "REPORT" OrElse Times = "START") Then
+                Times &= " " & JctString(1).ToUpper
+                JctString(1) = JctString(2)
+              End If
               Select Case Times
                 Case "DURATION" : newJcts.timeInfo.Duration = JctString(1)
                 Case "HYDRAULIC TIMESTEP" : newJcts.timeInfo.HydroStep = JctString(1)
@@ -434,8 +439,12 @@ Partial Friend Class TransferEPA_Form
               For Count = 0 To JctString.Length - 1
                 JctString(Count) = JctString(Count).Trim
               Next
-              ' As in TIMES, only the first field is matched and only the second is stored.
+              ' As in TIMES, the key is matched and only the field after it is stored.
               Dim Options As String = JctString(0).ToUpper
+              If JctString.Length > 2 AndAlso (Options = "SPECIFIC" OrElse Options = "DEMAND" OrElse Options = "EMITTER") Then
+                Options &= " " & JctString(1).ToUpper
+                JctString(1) = JctString(2)
+              End If
               Select Case Options
                 Case "UNITS" : newJcts.options.Units = JctString(1)
                 Case "HEADLOSS" : newJcts.options.HeadLossModel = JctString(1)
