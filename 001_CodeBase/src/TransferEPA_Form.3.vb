@@ -118,6 +118,7 @@ Partial Friend Class TransferEPA_Form
 
             ' Index 0 is never counted; all model arrays here are walked from 1.
             For i = 1 To PipeObj.Length - 1
+                If PipeObj(i) Is Nothing Then Continue For
                 Select Case PipeObj(i).RoughnessType
                     Case GlobalDeclarations.frictionModels.frictionAbsolute
                         numFrictionModels(GlobalDeclarations.frictionModels.frictionAbsolute) += 1
@@ -209,6 +210,7 @@ Partial Friend Class TransferEPA_Form
             'QA - Check
             For i = 1 To JctObj.Length - 1
                 JUNCTION = JctObj(i)
+                If JUNCTION Is Nothing Then Continue For
                 ' Types in these ranges take this branch and skip the plain-junction branch. A
                 ' type here that matches none of the cases below gets no entry from this loop.
                 If ((JUNCTION.JctType >= 2) And (JUNCTION.JctType <= 4)) Or ((JUNCTION.JctType >= 8) And (JUNCTION.JctType <= 10)) Or ((JUNCTION.JctType >= 12) And (JUNCTION.JctType <= 14)) Or ((JUNCTION.JctType >= 17) And (JUNCTION.JctType <= 19)) Or (JUNCTION.JctType >= 21) Then
@@ -323,6 +325,7 @@ Partial Friend Class TransferEPA_Form
                             Case 3
                                 ShowMsg("Export Error  - Constant Pressure Drop Valve is not supported by EPANET")
                                 EPA.AddJct(JUNCTION.Name, JUNCTION.Number, 0, 0, 0, "")
+                                Continue For
                         End Select
 
                         AddUpstreamBookend(JUNCTION, isHorizontal, upBkendNum, EPA, Xmax, Ymax)
@@ -345,10 +348,12 @@ Partial Friend Class TransferEPA_Form
                         ' roughness are taken from the upstream pipe.
                         Dim diameter As Double = Math.Round(PipeObj(JUNCTION.GetUpstreamPipeIndex).ID * Convert_To_Feet(PipeObj(JUNCTION.GetUpstreamPipeIndex).IDUnits) * 12, 2)
                         Dim roughness As Double = PipeObj(JUNCTION.GetUpstreamPipeIndex).Roughness
+                        If PipeObj(JUNCTION.GetUpstreamPipeIndex).RoughnessType = frictionModels.frictionAbsolute Then roughness = Math.Round(roughness * Convert_To_Feet(PipeObj(JUNCTION.GetUpstreamPipeIndex).RoughnessUnits), 4)
                         Dim loss As Double = JUNCTION.JCheckValve.LossValueUser
 
                         If JctObj(PipeObj(JUNCTION.GetDownstreamPipeIndex).DownstreamJctIndex).Name = "Bookend(downstream)" Then
                             EPA.AddPipe(downBkendNum, JctObj(PipeObj(JUNCTION.GetUpstreamPipeIndex).UpstreamJctIndex).Number, JctObj(PipeObj(JUNCTION.GetDownstreamPipeIndex).DownstreamJctIndex).Number, 1, diameter, roughness, loss, EPA_PipeStatus.CV, False, False, "", "", "", "")
+                            downBkendNum = downBkendNum + 1
                         Else
                             EPA.AddPipe(downBkendNum, upBkendNum - 1, upBkendNum, 1, diameter, roughness, loss, EPA_PipeStatus.CV, False, False, "", "", "", "")
                             downBkendNum = downBkendNum + 1
@@ -386,6 +391,7 @@ Partial Friend Class TransferEPA_Form
             'Add reservoirs
             For i = 1 To JctObj.Length - 1
                 JUNCTION = JctObj(i)
+                If JUNCTION Is Nothing Then Continue For
                 If Not JUNCTION.JTank Is Nothing Then
                     If JUNCTION.JTank.TankType = TankTypes.RESERVOIR Then
                         ' The reservoir head is the surface pressure converted to feet of water.
@@ -398,6 +404,7 @@ Partial Friend Class TransferEPA_Form
             'Add tanks
             For i = 1 To JctObj.Length - 1
                 JUNCTION = JctObj(i)
+                If JUNCTION Is Nothing Then Continue For
                 If Not JUNCTION.JTank Is Nothing Then
                     If Not JUNCTION.JTank.TankType = TankTypes.RESERVOIR Then
                         ' A value of 1 selects a volume curve, numbered from the shared curve
@@ -460,6 +467,7 @@ Partial Friend Class TransferEPA_Form
             'Add demands to junctions and emitters
             For i = 1 To JctObj.Length - 1
                 JUNCTION = JctObj(i)
+                If JUNCTION Is Nothing Then Continue For
                 Dim DemandVal As Double
 
                 ' Type 12 gets no emitter. Type 16 sprinklers become emitters with the loss value
