@@ -597,6 +597,8 @@ Partial Friend Class TransferEPA_Form
                 corrections.Add(valves(i).Number, maxnum)
                 valves(i).Number = maxnum
                 maxnum += 1
+            Else
+                maxnum = valves(i).Number + 1
             End If
         Next i
 
@@ -605,6 +607,8 @@ Partial Friend Class TransferEPA_Form
                 corrections.Add(pumps(i).Number, maxnum)
                 pumps(i).Number = maxnum
                 maxnum += 1
+            Else
+                maxnum = pumps(i).Number + 1
             End If
         Next i
     End Sub
