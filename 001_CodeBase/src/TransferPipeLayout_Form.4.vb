@@ -49,7 +49,9 @@ Partial Friend Class TransferPipeLayout_Form
             Case "Pipe"
                 AFTObjectType = 888
         End Select
+        Dim ChosenType As JunctionTypeEnum = AFTObjectType
         For I = 1 To grdPCFObjects.Rows - 1
+            AFTObjectType = ChosenType
             PCFObj = grdPCFObjects.RowData(I)
             PCFObjType = grdPCFObjects.Cell(0, I, 2)
             ' Generated pipes are matched against the menu tag as ordinary "PIPE" rows.
@@ -218,7 +220,7 @@ Partial Friend Class TransferPipeLayout_Form
         frmProps.MinimizeBox = False
         frmProps.MaximizeBox = False
         frmProps.ControlBox = False
-        frmProps.Height = Me.Height - grdPCFObjects.PointToScreen(New Point(0, 0)).Y
+        frmProps.Height = Me.Bottom - grdPCFObjects.PointToScreen(New Point(0, 0)).Y
         If frmProps.Width < 400 Then
             frmProps.Width = 400
         End If
