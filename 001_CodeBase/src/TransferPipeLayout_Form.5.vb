@@ -136,7 +136,7 @@ Partial Friend Class TransferPipeLayout_Form
                 Node.PointEnd = NodePoints.Item(Node.ToNode)
                 ' Y is taken as the vertical axis for elevation.
                 Node.PointStart.Elevation = Node.PointStart.Y
-                Node.PointEnd.Elevation = Node.PointStart.Y
+                Node.PointEnd.Elevation = Node.PointEnd.Y
 
                 nodesProcessed.Add(key1, Node)
             End If
@@ -231,7 +231,7 @@ Partial Friend Class TransferPipeLayout_Form
                 ' Flanges get no PCFObjectLink, so they keep the centre point built here.
                 Dim Flange As New PCFObject(PCFObjectTypeEnum.None)
                 Flange.PCFOriginalType = "Flange"
-                Flange.PCFPoints.Add(New PCFPoint("CENTRE-POINT", ele.DeltaZ, ele.DeltaX, ele.DeltaY, ele.Diameter, ele.FromNode))
+                Flange.PCFPoints.Add(New PCFPoint("CENTRE-POINT", NodePoints(ele.ToNode).X, NodePoints(ele.ToNode).Y, NodePoints(ele.ToNode).Z, ele.Diameter, ele.FromNode))
                 Flange.PCFTypeIndex = ele.FlangeIndex
                 If CNF.Flanges.Count >= ele.FlangeIndex Then
                     Flange.PCFMisc = CNF.Flanges(ele.FlangeIndex - 1).ToString
