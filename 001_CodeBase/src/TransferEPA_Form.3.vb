@@ -179,10 +179,11 @@ Partial Friend Class TransferEPA_Form
                     ' gives 6.0.
                     Dim diameter As Double = Math.Round(PIPE.ID * Convert_To_Feet(PIPE.IDUnits) * 12, 4)
                     Dim roughness As Double
-                    ' Absolute roughness is a length and is converted to feet. A Hazen-Williams
-                    ' coefficient has no unit and is passed unchanged.
+                    ' Absolute roughness is a length and is written in millifeet, the unit EPANET
+                    ' reads for D-W in US units. A Hazen-Williams coefficient has no unit and is
+                    ' passed unchanged.
                     If PIPE.RoughnessType = frictionModels.frictionAbsolute Then
-                        roughness = Math.Round(PIPE.Roughness * Convert_To_Feet(PIPE.RoughnessUnits), 4)
+                        roughness = Math.Round(PIPE.Roughness * Convert_To_Feet(PIPE.RoughnessUnits) * 1000, 4)
                     Else
                         roughness = PIPE.Roughness
                     End If
@@ -348,7 +349,7 @@ Partial Friend Class TransferEPA_Form
                         ' roughness are taken from the upstream pipe.
                         Dim diameter As Double = Math.Round(PipeObj(JUNCTION.GetUpstreamPipeIndex).ID * Convert_To_Feet(PipeObj(JUNCTION.GetUpstreamPipeIndex).IDUnits) * 12, 2)
                         Dim roughness As Double = PipeObj(JUNCTION.GetUpstreamPipeIndex).Roughness
-                        If PipeObj(JUNCTION.GetUpstreamPipeIndex).RoughnessType = frictionModels.frictionAbsolute Then roughness = Math.Round(roughness * Convert_To_Feet(PipeObj(JUNCTION.GetUpstreamPipeIndex).RoughnessUnits), 4)
+                        If PipeObj(JUNCTION.GetUpstreamPipeIndex).RoughnessType = frictionModels.frictionAbsolute Then roughness = Math.Round(roughness * Convert_To_Feet(PipeObj(JUNCTION.GetUpstreamPipeIndex).RoughnessUnits) * 1000, 4)
                         Dim loss As Double = JUNCTION.JCheckValve.LossValueUser
 
                         If JctObj(PipeObj(JUNCTION.GetDownstreamPipeIndex).DownstreamJctIndex).Name = "Bookend(downstream)" Then

@@ -12,7 +12,7 @@ Partial Friend Class TransferPipeLayout_Form
 			Dim pObj As PCFObject = DirectCast(grdPCFObjects.RowData(grdPCFObjects.Row), PCFObject)
 			If pObj Is Nothing Then Exit Sub
 			If grdPCFObjects.RowHidden(grdPCFObjects.Row) = False Then
-				Dim values() As String = pObj.ToString(chkAdvanced.Checked).Split(vbCrLf)
+				Dim values() As String = pObj.ToString(chkAdvanced.Checked).Split(New String() {vbCrLf}, StringSplitOptions.None)
 				For Each Value As String In values
 					lstProperties.Items.Add(Value)
 				Next
@@ -267,7 +267,13 @@ Partial Friend Class TransferPipeLayout_Form
 								.RoughnessType = 3
 							ElseIf EPA.EPAInfo.options.HeadLossModel = "D-W" Then
 								.RoughnessType = 0
-								.RoughnessUnits = "feet"
+								If EPAUnitsType = EPA_UnitType.Imperial Then
+									' Imperial D-W roughness is given in millifeet.
+									.Roughness = pobj.EPAPipe.Roughness / 1000
+									.RoughnessUnits = "feet"
+								Else
+									.RoughnessUnits = "mm"
+								End If
 							End If
 
 							.Losses = pobj.EPAPipe.MinorLoss

@@ -28,8 +28,9 @@ Partial Friend Class WorkspaceForm
     ''' become branches (heat exchangers when so named), tanks and reservoirs tanks, pumps pumps,
     ''' flow and pressure control valves control valves and the other valves valves. Each pipe
     ''' joins the junctions of its end nodes through its vertices and takes its length, diameter,
-    ''' roughness and minor loss in the file's units (feet and inches, or meters and mm). The import
-    ''' window (SourceForm) stays open; it closes its file itself.
+    ''' roughness and minor loss in the file's units (feet and inches, or meters and mm; D-W roughness
+    ''' in millifeet, stored as feet, or in mm). The import window (SourceForm) stays open; it closes
+    ''' its file itself.
     ''' </summary>
     Friend Sub EPA_PlaceComponents(ByVal ImportInfo As TransferEPA_Form.EPA_Info, ByVal JunctionNumbers As Dictionary(Of String, Integer),
                                    ByVal PipeNumbers As Dictionary(Of String, Integer), ByVal SourceForm As Form)
@@ -110,7 +111,9 @@ Partial Friend Class WorkspaceForm
                     .RoughnessType = 3
                 ElseIf ImportInfo.options.HeadLossModel = "D-W" Then
                     .RoughnessType = 0
-                    .RoughnessUnits = If(Imperial, "feet", "meters")
+                    ' D-W roughness is given in millifeet or in mm.
+                    If Imperial Then .Roughness = EPAPipe.Roughness / 1000
+                    .RoughnessUnits = If(Imperial, "feet", "mm")
                 End If
                 .Losses = EPAPipe.MinorLoss
             End With
