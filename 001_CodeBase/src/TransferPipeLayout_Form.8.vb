@@ -135,7 +135,7 @@ Partial Friend Class TransferPipeLayout_Form
                                                 .JFlowKnown.Flow = .JFlowKnown.Flow * 1000000 / 24
                                                 .JFlowKnown.FlowUnits = "liter/hr"
                                             Case "CMH"
-                                                .JFlowKnown.FlowUnits = "m3/day"
+                                                .JFlowKnown.FlowUnits = "m3/hr"
                                         End Select
                                     Else
                                         ' A zero demand leaves the branch boundary flow at its
@@ -162,7 +162,7 @@ Partial Friend Class TransferPipeLayout_Form
                                                     .JBranch.BoundaryFlow = .JBranch.BoundaryFlow * 1000000 / 24
                                                     .JBranch.BoundaryFlowUnits = "liter/hr"
                                                 Case "CMH"
-                                                    .JBranch.BoundaryFlowUnits = "m3/day"
+                                                    .JBranch.BoundaryFlowUnits = "m3/hr"
                                             End Select
                                         End If
                                     End If
@@ -190,11 +190,13 @@ Partial Friend Class TransferPipeLayout_Form
                                     JctObj(MaxJctIndex).JPump.PressureType = 0
                                     Dim RawDataFileRef As String
                                     Dim RawSetIndex As Integer
+                                    Dim FlowScale As Double = 1
                                     Select Case EPA.EPAInfo.options.Units
                                         Case "GPM"
                                             .JPump.FlowUnits = "gal/min"
                                         Case "MGD"
                                             .JPump.FlowUnits = "gal/day"
+                                            FlowScale = 1000000
                                         Case "IMGD" 'invalid spray flow unit/ pump unit
                                             .JPump.FlowUnits = If(EPA_units = EPA_UnitType.Imperial, "gal/min", "m3/hr")
                                         Case "AFD"
@@ -204,9 +206,10 @@ Partial Friend Class TransferPipeLayout_Form
                                         Case "LPM"
                                             .JPump.FlowUnits = "liter/min"
                                         Case "MLD"
-                                            .JPump.FlowUnits = If(EPA_units = EPA_UnitType.Imperial, "gal/min", "m3/hr")
+                                            .JPump.FlowUnits = "liter/hr"
+                                            FlowScale = 1000000 / 24
                                         Case "CMH"
-                                            .JPump.FlowUnits = "cm3/hr"
+                                            .JPump.FlowUnits = "m3/hr"
                                     End Select
                                     RawDataFileRef = ComponentData.RawDataManager.GetNextRawDataRef
                                     RawSetIndex = ComponentData.RawDataManager.CreateRawDataSet(RawDataFileRef)
@@ -216,7 +219,7 @@ Partial Friend Class TransferPipeLayout_Form
                                     ' element 0 is never copied. YValues must be at least as long
                                     ' as XValues. A curve with one or no elements adds no points.
                                     For j As Integer = 1 To iPump.XValues.Length - 1
-                                        ComponentData.RawDataManager(RawSetIndex).AddXYData(iPump.XValues(j), iPump.YValues(j), 1, 0, False)
+                                        ComponentData.RawDataManager(RawSetIndex).AddXYData(iPump.XValues(j) * FlowScale, iPump.YValues(j), 1, 0, False)
                                     Next j
                                     ' The data set is linked to the junction Number and to the
                                     ' current scenario only.
@@ -344,7 +347,7 @@ Partial Friend Class TransferPipeLayout_Form
                                         .JSpray.FlowUnits = "liter/min"
                                     Case "MLD"
                                     Case "CMH"
-                                        .JSpray.FlowUnits = "cm3/hr"
+                                        .JSpray.FlowUnits = "m3/hr"
                                 End Select
                                 ' The spray exits at 0 gauge pressure, in psig or in m H2O gauge
                                 ' to match the unit system.
