@@ -383,8 +383,8 @@ SkipObject:
     ''' <summary>
     ''' For a branch with a second elevation, each pipe slot with a negative number gets an
     ''' elevation delta of ElevationOut minus Elevation, so 12 and 10 give 2. Valves and control
-    ''' valves simply drop the second elevation. Any exception ends the pass for the remaining
-    ''' junctions without a message.
+    ''' valves simply drop the second elevation. An exception stops only the junction that raised
+    ''' it, and those junctions are listed in a message at the end.
     ''' </summary>
     Friend Sub CheckJunctionElevations()
         '-------------------------------------------------------------------------------
@@ -397,8 +397,10 @@ SkipObject:
         '
         '-------------------------------------------------------------------------------
         Dim tmpNum As Integer
-        Try
+        Dim FailedJcts As New Text.StringBuilder
             For JctIndex = 1 To MaxJctIndex
+                If JctObj(JctIndex) Is Nothing Then Continue For
+                Try
                 tmpNum = CInt(Str(JctObj(JctIndex).Number))
                 Select Case JctObj(JctIndex).JctType
                     Case JunctionTypeEnum.BRANCH
@@ -421,12 +423,15 @@ SkipObject:
                             JctObj(JctIndex).ElevationOut() = 0.0#
                         End If
                 End Select
+                Catch ex As Exception
+                    FailedJcts.AppendLine("Junction slot " & JctIndex & ": " & ex.Message)
+                End Try
             Next JctIndex
             For pipeindex = 1 To MaxPipeIndex
             Next pipeindex
-        Catch ex As Exception
-
-        End Try
+            If FailedJcts.Length > 0 Then
+                Call Common_Mod.ShowMessage("The elevations of the following junctions could not be checked:" & vbCrLf & FailedJcts.ToString(), 0, 48, Me, -1, MessageBoxDefaultButton.Button1, Nothing)
+            End If
     End Sub
 #End Region
 
