@@ -312,6 +312,8 @@ Partial Module UNITS
 
         Dim MessageString As String
 
+        Units = Trim(Units)
+
         ' A temperature difference needs only the 5/9 scale and no offset. That is why deg. C and
         ' deg. K share one factor and deg. F and deg. R share 1. For example, an 18 deg. R
         ' difference times 0.5555556 gives 10 deg. K. The labels here carry a period after "deg".

@@ -363,6 +363,8 @@ Partial Module UNITS
         'Set units of measure for Temperature conversion to std
         'units where std units are D  Rankine
 
+        Units = Trim(Units)
+
         Select Case Units
             Case "deg. C"
                 Return 1.8
