@@ -335,7 +335,7 @@ Partial Module UNITS
                 Convert_From_psiaOLD = 2.036018
 
             Case "kg/cm2"
-                Convert_From_psiaOLD = 0.07031211
+                Convert_From_psiaOLD = 0.07030697
 
             Case "kPa"
                 Convert_From_psiaOLD = 6.894759
@@ -425,7 +425,7 @@ Partial Module UNITS
                 Convert_From_psid = 2.036018
 
             Case "kg/cm2"
-                Convert_From_psid = 0.07031211
+                Convert_From_psid = 0.07030697
 
             Case "kPa"
                 Convert_From_psid = 6.894759

@@ -389,7 +389,7 @@ Partial Module UNITS
                 Convert_To_psiaOLD = 0.4911548
 
             Case "kg/cm2"
-                Convert_To_psiaOLD = 14.2223
+                Convert_To_psiaOLD = 14.22334
 
             Case "kPa"
                 Convert_To_psiaOLD = 0.1450377
@@ -474,7 +474,7 @@ Partial Module UNITS
                 Convert_To_psid = 0.4911548
 
             Case "kg/cm2"
-                Convert_To_psid = 14.2223
+                Convert_To_psid = 14.22334
 
             Case "kPa"
                 Convert_To_psid = 0.1450377

@@ -175,7 +175,7 @@ Partial Module UNITS
                 Case "in. Hg", "in. Hg (g)"
                     Convert_From_6_499A = 0.4911548
                 Case "kg/cm2", "kg/cm2 (g)"
-                    Convert_From_6_499A = 14.2223
+                    Convert_From_6_499A = 14.22334
                 Case "kPa", "kPa (g)"
                     Convert_From_6_499A = 0.1450377
                 Case "m H2O std.", "m H2O std. (g)"
@@ -284,7 +284,7 @@ Partial Module UNITS
             Case "in. Hg", "in. Hg (g)"
                 ConvertTo6_499A = 0.4911548
             Case "kg/cm2", "kg/cm2 (g)"
-                ConvertTo6_499A = 14.2223
+                ConvertTo6_499A = 14.22334
             Case "kPa", "kPa (g)"
                 ConvertTo6_499A = 0.1450377
             Case "m H2O std.", "m H2O std. (g)"

@@ -240,7 +240,7 @@ Partial Module UNITS
     ''' 1000 × MMH20_TO_PSI, since a meter is 1000 mm.
     ''' </summary>
     Private Const MH20_TO_PSI As Double = 1.4222953779958152
-    Private Const KGPCM2_TO_PSI As Double = 14.2223
+    Private Const KGPCM2_TO_PSI As Double = 14.22334
     Private Const MBAR_TO_PSI As Double = 0.01450377
     ' Density:
     Private Const GRPCM3_TO_LBMFT3 As Double = 62.42796548856325
