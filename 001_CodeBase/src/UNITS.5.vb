@@ -771,6 +771,7 @@ Partial Module UNITS
         If DiaUnits = "None" Then
             BaseArea = 0.0#
             BaseAreaUnits = ""
+            Exit Sub
         End If
 
         'find the units
