@@ -261,6 +261,7 @@ Partial Module UNITS
 
         Dim FamCtr As Integer
         Dim UnitsCtr As Integer
+        Dim Listed As Boolean
 
         'Write all the configured Units to the file
         For FamCtr = 0 To 40
@@ -268,12 +269,14 @@ Partial Module UNITS
                 ' Print does not end the line, so all listed units of a family land on one line
                 ' after FamilyName=. The PrintLine below ends it.
                 Print(FileNum, .FamilyName & "=")
+                Listed = False
                 For UnitsCtr = 1 To .NumUnits
                     ' Status 0 units are left out. Status 2 units get a leading *, so if unit 1 is
                     ' "seconds" (Status 1) and unit 2 is "minutes" (Status 2), the line reads
                     ' "seconds,*minutes" after the family name.
                     If .UnitType(UnitsCtr).Status <> 0 Then
-                        If UnitsCtr > 1 Then Print(FileNum, ",")
+                        If Listed Then Print(FileNum, ",")
+                        Listed = True
                         If .UnitType(UnitsCtr).Status = 2 Then Print(FileNum, "*")
                         Print(FileNum, .UnitType(UnitsCtr).Name)
                     End If
@@ -854,7 +857,7 @@ Partial Module UNITS
             Case "kg-m"
                 Convert_To_lbf_ft = 7.2330155              'Exact value as 1 kgf = 2.20462262 lbf, and 1 m = 3.280839896 ft
             Case "N-m"
-                Convert_To_lbf_ft = 0.7373104              'Lbf = 4.448222 N, and 1 m = 3.280839896 ft
+                Convert_To_lbf_ft = 0.7375621              'Lbf = 4.448222 N, and 1 m = 3.280839896 ft
             Case "lbf-ft"
                 Convert_To_lbf_ft = 1
             ' lbf-in is one twelfth of lbf-ft.

@@ -333,8 +333,8 @@ Partial Module UNITS
         Select Case Units
             Case "kg-m" '1 ft-lb = 	0.13825493
                 Return 0.13825493
-            Case "N-m" '1 ft-lb = 1.3562808
-                Return 1.3562808
+            Case "N-m" '1 ft-lb = 1.3558181
+                Return 1.3558181
             Case "lbf-ft"
                 Return 1.0#
             Case "lbf-in"
