@@ -373,13 +373,13 @@ Partial Module UNITS
       ' Inserts before the first entry whose name sorts after MissingUnit, which keeps the list
       ' alphabetical. Option Compare Text makes this comparison case-insensitive.
       With LocalCombo
-        For LocalIndex As Integer = 0 To .AFTList.Count
+        For LocalIndex As Integer = 0 To .AFTList.Count - 1
           If MissingUnit < .AFTList(LocalIndex).Name Then
             NewItemIndex = LocalIndex
             Exit For
           End If
         Next LocalIndex
-        If NewItemIndex < 0 Then NewItemIndex = .AFTList.Count + 1
+        If NewItemIndex < 0 Then NewItemIndex = .AFTList.Count
         .AFTListInsert(NewItemIndex, MissingUnit, GetUnitIndex(UnitType, MissingUnit))
         If SelectMissingUnits Then Change_ComboBox_ListIndex(LocalCombo, MissingUnit, False, False, False) 'Added code to select newly inserted units
       End With
