@@ -433,6 +433,7 @@ Partial Module UNITS
 				PipeUnits = .LengthUnits
 				CheckAndSetUnits(PipeUnits, SysUnit.LengthUnits, UnitFlags(SysUnit.LengthUnits), UnitError)
 				If UnitError > 0 Then ErrLocation = ErrLocation & vbCrLf & "Pipe #" & PipeNum & " Length " & PipeUnits
+				UnitError = 0
 				If .InitialFlowType = ePipeFlow.FlowKnown Then
 					PipeUnits = .InitialFlowUnits
 					CheckAndSetUnits(PipeUnits, SysUnit.FlowRateUnits, UnitFlags(SysUnit.FlowRateUnits), UnitError)
@@ -509,7 +510,7 @@ Partial Module UNITS
 		Next iPipe
 		' DESIGN ALERTS
 		For iCondition = 1 To DesignAlertMgr.NumDesignAlertSets
-			For iVariable = 1 To DesignAlertMgr.NumDesignAlertSets
+			For iVariable = iCondition To iCondition
 				With DesignAlertMgr.DesignAlertSet(iVariable)
 					For iPipe = 1 To .NumDesignAlertParams
 						Select Case .DASetObjType
@@ -525,6 +526,8 @@ Partial Module UNITS
 								Else
 									NumSys = SlurryOutputParams(System.Math.Abs(.DesignAlertParam(iPipe).Parameter)).UnitType
 								End If
+							Case Else
+								Continue For
 						End Select
 						CheckAndSetUnits(.DesignAlertParam(iPipe).Units, NumSys, UnitFlags(NumSys), UnitError)
 						If UnitError > 0 Then ErrLocation = ErrLocation & vbCrLf & " Design Alert '" & .DASetName & "' " & .DesignAlertParam(iPipe).Units
