@@ -542,7 +542,7 @@ Partial Module UNITS
             End If
             ' convert
             Select Case FamilyIndex
-                Case Sections.SECT_PRESSURE_DATA_ID, Sections.SectStatPressureDataId, Sections.SectPumpHeadDataId
+                Case Sections.SECT_PRESSURE_DATA_ID, Sections.SECT_ABS_PRESSURE_DATA_ID, Sections.SectStatPressureDataId, Sections.SectPumpHeadDataId
                     ConvertValue = ConvertPressure(ParamValue, BaseUnit, Units, -1)
                 Case Sections.SECT_TEMP_DATA_ID
                     ConvertValue = ConvertTemperature(ParamValue, BaseUnit, Units)
