@@ -76,8 +76,8 @@ Partial Module UNITS
         Select Case Units
             Case "Btu/lbm-R" : Convert_From_Btu_p_lbm_R = 1.0!
             ' cal/g-K and Btu/lbm-R are nearly the same size, so this factor stays close to 1. For
-            ' example, 0.5 Btu/lbm-R is 0.50004 cal/g-K and about 2.093 kJ/kg-K.
-            Case "cal/g-K" : Convert_From_Btu_p_lbm_R = 1.000081
+            ' example, 0.5 Btu/lbm-R is 0.50033 cal/g-K and about 2.093 kJ/kg-K.
+            Case "cal/g-K" : Convert_From_Btu_p_lbm_R = 1.000669
             ' The degrees cancel, so this is the same ft-lbf per Btu factor used for enthalpy.
             Case "ft-lbf/lbm-R" : Convert_From_Btu_p_lbm_R = 778.16925
             Case "kJ/kg-K" : Convert_From_Btu_p_lbm_R = 4.186801
@@ -559,9 +559,9 @@ Partial Module UNITS
             Case "hr-R/Btu" : Convert_From_hr_R_p_Btu = 1.0
             ' An hour is 3600 seconds, so s-R/Btu is 3600 times hr-R/Btu.
             Case "s-R/Btu" : Convert_From_hr_R_p_Btu = 3600.0
-            Case "K/kW" : Convert_From_hr_R_p_Btu = 0.00014636599
+            Case "K/kW" : Convert_From_hr_R_p_Btu = 1896.9032
             ' K/W is the K/kW factor divided by 1000.
-            Case "K/W" : Convert_From_hr_R_p_Btu = 0.00000014636599
+            Case "K/W" : Convert_From_hr_R_p_Btu = 1.8969032
 
             Case Else
                 MessageString = "An incorrect set of units was passed to the thermal resistance"

@@ -22,7 +22,7 @@ Partial Module UNITS
             Case "Btu/lbm-R"
                 Return 1.0#
             Case "cal/g-K" '1 cal/g K = 4184 J/kg/K
-                Return 0.999919
+                Return 0.99933104
             ' 0.0012850674 is 1/778.17, the number of Btu in one ft-lbf. The same factor appears
             ' again in the power and heat flux tables.
             Case "ft-lbf/lbm-R"
@@ -566,9 +566,9 @@ Partial Module UNITS
                 ' One hour is 3600 s.
                 Return 1 / 3600
             Case "K/kW"
-                Return 6832.1885
+                Return 0.00052717504
             Case "K/W"
-                Return (1000) * 6832.1885
+                Return (1000) * 0.00052717504
             Case Else
                 Dim sMsg As String = _
                     "An incorrect set of units was passed to the thermal resistance"
