@@ -1062,6 +1062,7 @@ Public Class UserOptionsForm
             End If
             'Postpone applying temperary units change until user wants to apply
             ParamPrefRead(NOSIZE, TempString)
+            ParamPrefHeadingFound = True
         End If
 
         'read unit settings if no option is set
@@ -1070,6 +1071,7 @@ Public Class UserOptionsForm
             LoadHeadingData(FileNum, tempSectionHeader, getSizeStatus, False, False)
             If getSizeStatus > 0 Then
                 UnitPrefRead(NOSIZE, TempString, False)
+                UnitPrefHeadingFound = True
             End If
         End If
 
@@ -1078,6 +1080,15 @@ Public Class UserOptionsForm
         ' If no heading was found in the file, restore the original parameter data
         If (Not (UnitPrefHeadingFound Or ParamPrefHeadingFound)) Then
             ParameterData = SaveParameterInfo
+        End If
+        'drop the parameter and unit pages so they are rebuilt from the loaded values; the other
+        'pages keep their unsaved edits
+        UCUnitSystem = Nothing
+        UCUnitItems = Nothing
+        UCParamPipeJct = Nothing
+        UCParamTypes = Nothing
+        If (TVW_Options.SelectedNode IsNot Nothing) Then
+            TVW_Options_AfterSelect(Nothing, Nothing)
         End If
         Cursor.Current = System.Windows.Forms.Cursors.Default
         'don't let user push OK button twice
