@@ -552,7 +552,7 @@ Partial Friend Class ValveForm
 		Dim CVGuide As ValveCVDataForm = New ValveCVDataForm
 		CVGuide.ShowDialog(Me)
 		' Cancel leaves all three factor boxes unchanged.
-		If CVGuide.DialogResult = System.Windows.Forms.DialogResult.Cancel Then Exit Sub
+		If CVGuide.DialogResult = System.Windows.Forms.DialogResult.Cancel Then CVGuide.Dispose() : Exit Sub
 		' The old factors are cleared first. Any factor the guide returns as zero or less then
 		' ends up blank instead of keeping the previous value.
 		TXT_FD.Text = ""
@@ -561,5 +561,6 @@ Partial Friend Class ValveForm
 		If CVGuide.FD > 0 Then TXT_FD.Text = ToSTR(CVGuide.FD)
 		If CVGuide.FL > 0 Then TXT_FL.Text = ToSTR(CVGuide.FL)
 		If CVGuide.XT > 0 Then TXT_xt.Text = ToSTR(CVGuide.XT)
+		CVGuide.Dispose()
 	End Sub
 End Class
