@@ -79,7 +79,7 @@ Partial Friend Class ValveForm
                     TAB_Curve_Graph.TabVisible = False
                     TAB_Curve_ParametersAndConstants.TabVisible = False
                     GRD_LossMultiplier.ScrollBars = ScrollBars.Both
-                    SpecWindowLoadMultiplierHeaders(Me, True, "Cv", True, True, True, 8)
+                    SpecWindowLoadMultiplierHeaders(Me, True, If(LocalLossModel = LossModelEnum.lossModelSpecific, "Cv", "Kv"), True, True, True, 8)
                 Else
                     TAB_Curve.Visible = False
                 End If
