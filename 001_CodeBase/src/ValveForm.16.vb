@@ -289,12 +289,14 @@ Partial Friend Class ValveForm
                     sMsg = sMsg & " custom loss coefficients select the User Defined 3-K type."
                     Call MsgBox(sMsg, MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation, AFTAppName)
                     KeyCode = 0
+                    eventArgs.SuppressKeyPress = True
                 End If
             Case 3
                 If (KeyCode = System.Windows.Forms.Keys.Delete) Or (KeyCode = System.Windows.Forms.Keys.Insert) Then
                     sMsg = "Adjusted Equivalent Length valve losses cannot be modified."
                     Call MsgBox(sMsg, MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation, AFTAppName)
                     KeyCode = 0
+                    eventArgs.SuppressKeyPress = True
                 End If
         End Select
 
@@ -344,6 +346,7 @@ Partial Friend Class ValveForm
                     sMsg = sMsg & " custom loss coefficients select the User Defined 3-K type."
                     Call MsgBox(sMsg, MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation, AFTAppName)
                     KeyCode = 0
+                    eventArgs.SuppressKeyPress = True
                 End If
         End Select
 
@@ -444,6 +447,7 @@ Partial Friend Class ValveForm
     End Sub
 
     Private Sub OPT_ValveSource_EquivLength_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles OPT_ValveSource_EquivLength.CheckedChanged
+        If Not OPT_ValveSource_EquivLength.Checked Then Exit Sub
         TAB_Curve.Visible = False
         CHK_RedPortLoss.Visible = False
         FRM_RedPortLoss.Visible = False
@@ -576,6 +580,7 @@ Partial Friend Class ValveForm
             .HideObjectList = True
             ' Modal, so the list below is rebuilt only after the manager closes.
             .ShowDialog(Me)
+            .Dispose()
         End With
 
         DesignAlertMgr.FillDesignAlertCheckedList(LST_DesignAlerts, 23, True)
