@@ -185,6 +185,7 @@ Partial Friend Class ValveForm
 
                 End If
 
+                loccVTCurve.Dispose()
 
             ' This path always overwrites the open-percent data. No existing data is passed in, so
             ' the calculator starts empty.
@@ -229,6 +230,7 @@ Partial Friend Class ValveForm
 
                 End If
 
+                loccVTCurve.Dispose()
 
         End Select
 
