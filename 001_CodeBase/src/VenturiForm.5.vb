@@ -127,7 +127,7 @@ Partial Friend Class VenturiForm
         Exit Sub
 
 ErrorHandler:
-        Stop
+        If System.Diagnostics.Debugger.IsAttached Then Stop
 
         Resume Next
     End Sub
