@@ -91,7 +91,7 @@ Partial Friend Class VenturiForm
 		End With
 
 		SizeGridGeneric(GRD_Constants, 10, 0, False, False)
-		TAB_Curve.SelectedTab = TAB_Curve_ParametersAndConstants
+		If Not IsAutomatedSizingUsedAny Then TAB_Curve.SelectedTab = TAB_Curve_ParametersAndConstants
 
 		
 		If HighlightOn = -1 Then ToggleHighlightTwice()
@@ -134,7 +134,7 @@ Partial Friend Class VenturiForm
         End With
 
         SizeGridGeneric(GRD_Constants, 10, 0, False, False)
-        TAB_Curve.SelectedTab = TAB_Curve_ParametersAndConstants
+        If Not IsAutomatedSizingUsedAny Then TAB_Curve.SelectedTab = TAB_Curve_ParametersAndConstants
 
         If HighlightOn = -1 Then ToggleHighlightTwice()
 
