@@ -205,8 +205,9 @@ Partial Friend Class VisualForm
         If EscapeKeyPressed = True Then 'Escape pressed to cancel operation
             EscapeKeyPressed = False
             VisualReportMode = visualReportModeEnum.visualreportModeNone
+            nextphase = visualReportModeEnum.visualreportModeNone
         End If
-        If eventSender.Button = System.Windows.Forms.MouseButtons.Left Then
+        If eventArgs.Button = System.Windows.Forms.MouseButtons.Left Then
 
             'hide handles for resizing when leaving a mode
             AnnotationMgr.HideHandles(2)
@@ -454,6 +455,7 @@ Partial Friend Class VisualForm
                             .ShowAnnotation(DiagramVR, GoCurrentAnnotation)
                             result = .ShowDialog()
                         End With
+                        AnnotationForm.Dispose()
                         AnnotationMgr.SetZorders()
                     Case visualReportModeEnum.visualreportModeNone
 
@@ -656,7 +658,7 @@ Partial Friend Class VisualForm
 
                 ' A drag toward larger X selects only objects fully inside the band. A drag the
                 ' other way also selects objects the band merely touches.
-                If StartPoint.X < e.X Then
+                If StartPoint.X < docpoint.X Then
                     DiagramVR.SelectInRectangleStyle = GoPickInRectangleStyle.SelectableOnlyContained
                 Else
                     DiagramVR.SelectInRectangleStyle = GoPickInRectangleStyle.SelectableOnlyIntersectsBounds

@@ -278,8 +278,9 @@ Partial Friend Class VisualReport_Form
         If EscapeKeyPressed = True Then
             EscapeKeyPressed = False
             VisualReportMode = visualreportModeEnum.visualreportModeNone
+            TempState = visualreportModeEnum.visualreportModeNone
         End If
-        If eventSender.Button = Windows.Forms.MouseButtons.Left Then
+        If eventArgs.Button = Windows.Forms.MouseButtons.Left Then
             AnnotationMgr.HideHandles(2)
             Select Case VisualReportMode
                 Case visualreportModeEnum.visualreportModeAnnotate

@@ -184,6 +184,7 @@ SkipUndoCheck:
                                 AnnotationMgr.SetZorders()
                                 UndoFlag = editEnum.EditNone
                             End With
+                            frm.Dispose()
                         Case workspaceModeEnum.workspaceModeDrawMultiplePipe, workspaceModeEnum.workspaceModeDrawSinglePipe
                             If DiagramWS.AFTPipeDrawStyle = AFTDiagram.AFTPipeDrawStyleEnum.Isometric Then
                                 ' In isometric drawing the pipe snaps before PipeChangeEffect, so
