@@ -1961,7 +1961,7 @@ Partial Class VisualOptionsForm
         Me.AcceptButton = Me.BTN_Show
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         Me.BackColor = System.Drawing.SystemColors.Control
-        Me.CancelButton = Me.BTN_DefaultLocation
+        Me.CancelButton = Me.BTN_Cancel
         Me.ClientSize = New System.Drawing.Size(744, 622)
         Me.ControlBox = False
         Me.Controls.Add(Me.BTN_SetAsDefault)
