@@ -173,7 +173,7 @@ Partial Friend Class VisualOptionsForm
 		' concision is the order of magnitude of MinForDigits, and Min is truncated relative to it
 		' and the selected digit count. With 3 digits, 12345 (concision 4) becomes 12340, and
 		' 12.345 (concision 1) becomes 12.34.
-		concision = CInt(Math.Log10(MinForDigits))
+		If MinForDigits > 0 Then concision = CInt(Math.Log10(MinForDigits))
 		Select Case concision
 			Case Is < 0
 				Min = CSng(Min * 10 ^ (-concision + CDbl(CMB_Digits.AFTListSelectedNameText)))
