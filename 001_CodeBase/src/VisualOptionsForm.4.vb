@@ -24,9 +24,9 @@ Partial Friend Class VisualOptionsForm
                 ' this list by its object number, not by position.
                 Index = LST_ShowJcts.AFTListGetIndex(JCount)
                 If LST_ShowJcts.GetSelected(Index) Then
-                    .LST_ShowJcts.SetItemChecked(Index, True)
+                    .LST_ShowJcts.SetItemChecked(Item, True)
                 Else
-                    .LST_ShowJcts.SetItemChecked(Index, False)
+                    .LST_ShowJcts.SetItemChecked(Item, False)
                 End If
             Next Item
 
@@ -54,6 +54,7 @@ Partial Friend Class VisualOptionsForm
 
 
         End With
+        SelectForm.Dispose()
 
 
         SetCheckBoxes(LST_ShowJcts, 1)
@@ -75,10 +76,10 @@ Partial Friend Class VisualOptionsForm
             For Item = 0 To .LST_ShowPipes.AFTList.Count - 1
                 PipeCount = .LST_ShowPipes.AFTList.Item(Item).Value
                 Index = LST_ShowPipes.AFTListGetIndex(PipeCount)
-                If LST_ShowPipes.GetSelected(Item) Then
-                    .LST_ShowPipes.SetItemChecked(Index, True)
+                If LST_ShowPipes.GetSelected(Index) Then
+                    .LST_ShowPipes.SetItemChecked(Item, True)
                 Else
-                    .LST_ShowPipes.SetItemChecked(Index, False)
+                    .LST_ShowPipes.SetItemChecked(Item, False)
                 End If
             Next Item
 
@@ -767,6 +768,7 @@ Partial Friend Class VisualOptionsForm
             If JctObj(JctNum).ShowOnVR = True Or ResetToWorkspace Then
                 If JctObj(JctNum).ShowOnVR = True Then
                     'object was turned on under the Worksapce Preferences select command
+                    JctOnOff = 0
                     PutBit(1, 4, JctOnOff)
                 Else
                     TempString = LST_ShowJcts.AFTList.Item(ListIndex).Name
