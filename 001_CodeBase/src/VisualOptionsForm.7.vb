@@ -175,7 +175,15 @@ Partial Friend Class VisualOptionsForm
 						Exit For
 					End If
 				Next
-			Else 'control or trans output
+			ElseIf InOutType = 1 Then 'control
+				For Index = 0 To LST_JctResults.AFTList.Count - 1
+					IDIndex = LST_JctResults.AFTList.Item(Index).Value
+					If SavedJctList(i) = (COMPDATA.OutputData.DisplayOrderJct(IDIndex).ParamID) Then
+						LST_JctResults.SetItemChecked(Index, True)
+						Exit For
+					End If
+				Next
+			Else 'input or trans output
 				For Index = 0 To LST_JctResults.AFTList.Count - 1
 					If SavedJctList(i) = (LST_JctResults.AFTList.Item(Index).Value) Then
 						LST_JctResults.SetItemChecked(Index, True)
@@ -256,9 +264,8 @@ Partial Friend Class VisualOptionsForm
 		ActiveColor = -1
 		ActiveMap = -1
 
-		' Called directly to refresh the operation label. This always shows the greater-than text,
-		' whichever operation option is checked.
-		OPT_Operation_GreaterThan_CheckedChanged(OPT_Operation_GreaterThan, New System.EventArgs())
+		' Called directly to refresh the operation label from the checked operation option.
+		RefreshOperationLabel()
 		LBL_InOutDescription_DisplayParameters.Text = "The features on this tab folder are specified for the input mode only."
 		LBL_InOutDescription_ColorMap.Text = LBL_InOutDescription_DisplayParameters.Text
 		Text = "Visual Report Control - Input Mode"
@@ -295,7 +302,7 @@ Partial Friend Class VisualOptionsForm
 		ActiveMap = -1
 
 
-		OPT_Operation_GreaterThan_CheckedChanged(OPT_Operation_GreaterThan, New System.EventArgs())
+		RefreshOperationLabel()
 		LBL_InOutDescription_DisplayParameters.Text = "The features on this tab folder are specified for the steady output mode only."
 		LBL_InOutDescription_ColorMap.Text = LBL_InOutDescription_DisplayParameters.Text
 		If FORMMDI.AnalysisType = analysisTypeEnum.analysisTypeTransientWH Then
@@ -338,7 +345,7 @@ Partial Friend Class VisualOptionsForm
 		ActiveColor = -1
 		ActiveMap = -1
 
-		OPT_Operation_GreaterThan_CheckedChanged(OPT_Operation_GreaterThan, New System.EventArgs())
+		RefreshOperationLabel()
 		LBL_InOutDescription_DisplayParameters.Text = "The features on this tab folder are specified for the transient output mode only."
 		LBL_InOutDescription_ColorMap.Text = LBL_InOutDescription_DisplayParameters.Text
 		Text = "Visual Report Control - Transient Output Mode"
@@ -373,6 +380,20 @@ Partial Friend Class VisualOptionsForm
 
 	Private Sub OPT_Operation_LessThanEqualTo_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles OPT_Operation_LessThanEqualTo.CheckedChanged
 		LBL_Operation.Text = Trim(Oper(1))
+	End Sub
+
+	Private Sub RefreshOperationLabel()
+		If OPT_Operation_LessThan.Checked Then
+			LBL_Operation.Text = Trim(Oper(0))
+		ElseIf OPT_Operation_LessThanEqualTo.Checked Then
+			LBL_Operation.Text = Trim(Oper(1))
+		ElseIf OPT_Operation_Equal.Checked Then
+			LBL_Operation.Text = Trim(Oper(2))
+		ElseIf OPT_Operation_GreaterThanEqualTo.Checked Then
+			LBL_Operation.Text = Trim(Oper(3))
+		Else
+			LBL_Operation.Text = Trim(Oper(4))
+		End If
 	End Sub
 
 	Private Sub cmParams_ItemClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ToolStripItemClickedEventArgs) Handles cmParams.ItemClicked
@@ -450,7 +471,7 @@ Partial Friend Class VisualOptionsForm
 				Msg = Msg & Chr(13) & Chr(10) & "Do you want to continue?"
 				' Resetting label locations overwrites all current text positions, so it asks for
 				' confirmation first. Cancel leaves before any parent data is copied.
-				result = MsgBox(Msg, MsgBoxStyle.OkCancel Or MsgBoxStyle.Critical Or MsgBoxStyle.Question, AFTAppName)
+				result = MsgBox(Msg, MsgBoxStyle.OkCancel Or MsgBoxStyle.Question, AFTAppName)
 				If result = MsgBoxResult.Cancel Then
 					Me.Cursor = Cursors.Default
 					Exit Sub
