@@ -204,7 +204,10 @@ Partial Friend Class VisualReport_Form
         SetFonts(Me)
         Dim FORMIcon As Bitmap
         FORMIcon = New Bitmap(FORMMenus.tb_Window_VisualReport.Image) 'set icons from toolbar buttons
-        Me.Icon = System.Drawing.Icon.FromHandle(FORMIcon.GetHicon())
+        Dim hIcon As IntPtr = FORMIcon.GetHicon()
+        Me.Icon = CType(System.Drawing.Icon.FromHandle(hIcon).Clone(), System.Drawing.Icon)
+        DestroyIcon(hIcon)
+        FORMIcon.Dispose()
         AddToolBar(StandaloneBarDockControl1, FORMMenus.tsb_Visual_Report)
         ' This replaces the designer's Tag string with the PrimaryWindowEnum value.
         Me.Tag = PrimaryWindowEnum.VISUAL_REPORT_WINDOW
@@ -481,6 +484,7 @@ Partial Friend Class VisualReport_Form
                         .ShowAnnotation(DiagramVR, GoCurrentAnnotation)
                         .ShowDialog()
                     End With
+                    AFTannotate.Dispose()
                     ComponentData.AnnotationMgr.SetZorders()
                 Case visualreportModeEnum.visualreportModeNone
                     Dim itRef As GoCollectionEnumerator = Me.DiagramVR.Selection.GetEnumerator()
@@ -663,7 +667,7 @@ Partial Friend Class VisualReport_Form
         Dim maxX As Integer = CInt(dp.X)
         Dim maxY As Integer = CInt(dp.Y)
         If e.Button = Windows.Forms.MouseButtons.Left Then
-            If StartPoint.X < e.X Then
+            If StartPoint.X < dp.X Then
                 DiagramVR.SelectInRectangleStyle = CType(257, GoPickInRectangleStyle)
             Else
                 DiagramVR.SelectInRectangleStyle = CType(258, GoPickInRectangleStyle)
