@@ -41,6 +41,8 @@ Partial Module WORKMOD
         Dim ShowMultScenarioWarning As Boolean
         Dim OldCursor As Cursor
 
+        If EXE_Mode Then On Error GoTo ERROR_Renamed
+
         'Change the cursor to the hourglass to show the calculation is working
         OldCursor = Cursor.Current
         Cursor.Current = Cursors.WaitCursor
@@ -74,7 +76,7 @@ Partial Module WORKMOD
             FORMWorkspace.UndoFlag = editEnum.EditDeleted
             FORMWorkspace.RedoFlag = False
         Else
-            GoTo ERROR_Renamed
+            Err.Raise(14)
         End If
 
 DO_IT_NOW:
@@ -308,10 +310,10 @@ ERROR_Renamed:
         Else
             GridCellSizeWidth = (GridCellSizeWidth \ Diagram.GridCellSize.Width + 1) * Diagram.GridCellSize.Width
         End If
-        ' The height is rounded to the same GridCellSize.Width multiple as the width.
-        If GridCellSizeHeight Mod Diagram.GridCellSize.Width = 0 Then
+        ' The height is rounded to a GridCellSize.Height multiple in the same way.
+        If GridCellSizeHeight Mod Diagram.GridCellSize.Height = 0 Then
         Else
-            GridCellSizeHeight = (GridCellSizeHeight \ Diagram.GridCellSize.Width + 1) * Diagram.GridCellSize.Width
+            GridCellSizeHeight = (GridCellSizeHeight \ Diagram.GridCellSize.Height + 1) * Diagram.GridCellSize.Height
         End If
         'Build Junction Array
         FORMWorkspace.DiagramWS.Selection.Clear()
