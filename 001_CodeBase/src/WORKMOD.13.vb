@@ -735,11 +735,11 @@ Partial Module WORKMOD
             ' covers indices up to the saved bounds, so restored objects are not included.
             If WorkspacePref.ForceUpdateConnections = -1 AndAlso FORMMenus.tb_View_ShowObjectStatus.Pressed Then
                 For i = 1 To JctArrayUB
-                    SwapIntegers(JctDefineUndoArray(i), CInt(JctObj(i).Defined))
+                    SwapIntegers(JctDefineUndoArray(i), JctObj(i).Defined)
                     SwapIntegers(JctConnectNumberUndoArray(i), JctObj(i).NumberOfPipes)
                 Next i
                 For i = 1 To PipeArrayUB
-                    SwapIntegers(PipeDefineUndoArray(i), CInt(PipeObj(i).Defined))
+                    SwapIntegers(PipeDefineUndoArray(i), PipeObj(i).Defined)
                 Next i
             End If
             SetSelectedArrays()
