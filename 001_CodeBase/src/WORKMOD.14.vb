@@ -378,6 +378,7 @@ Partial Module WORKMOD
         Dim ErrString As String
 
         'error checking
+        On Error Resume Next
 
         ErrorFlag = 0
         TempFNum = FreeFile()
@@ -668,6 +669,7 @@ Partial Module WORKMOD
                     FORMWorkspace.WorkspacePipeIndex = 0
                     FORMWorkspace.WorkspaceJctIndex = 0
                 End If
+                JSF.Dispose()
             End If
             If GeneralDebugFlag = gendebugEnum.gendebugSpecWinClose Then
                 Call WriteDebugLineToFile("  Checking loop -- J" & ToSTR(FORMWorkspace.WorkspaceJctIndex) & " -- P" & ToSTR(FORMWorkspace.WorkspacePipeIndex), 0, "", 1, 0, False)
