@@ -72,6 +72,7 @@ Partial Module WORKMOD
                 End With
             End If
 
+            GeneralOptions.Dispose()
             System.Windows.Forms.Cursor.Current = OldCursor
         End If
 
@@ -128,11 +129,15 @@ Partial Module WORKMOD
                     If DlgResult <> Windows.Forms.DialogResult.OK Then
                         State = False
                     Else
+                        If CommonControls.IsCheckBoxChecked(.CHK_RememberSelection) Then
+                            COMPDATA.GeneralPref.ShowOrthoTips = False
+                        End If
                         COMPDATA.WorkspacePref.PipeDrawMode = COMPDATA.PipeDrawModeEnum.Isometric
                     End If
                 End With
             End If
 
+            GeneralOptions.Dispose()
             System.Windows.Forms.Cursor.Current = OldCursor
         End If
 
@@ -195,6 +200,7 @@ Partial Module WORKMOD
                             FoundDuplicate = True
                             If RemoveVertices Then
                                 .RemoveVertex(VertexToCheck)
+                                Exit For
                             End If
                         End If
                     End If
@@ -413,7 +419,7 @@ Partial Module WORKMOD
                     FoundIt = False
                     ' The sizing grid is searched by RowData matching PipeIndex, and Row is then
                     ' reused below as the sizing grid row.
-                    For Row = 1 To .Rows
+                    For Row = 1 To .Rows - 1
                         If .RowData(Row) = Pipe.PipeIndex Then
                             FoundIt = True
                             Exit For
