@@ -89,7 +89,7 @@ Partial Module WORKMOD
         FORMWorkspace.UndoString = BoundaryText
         FORMWorkspace.UndoFlag = editEnum.EditGO
 
-        ' The selection's extent: its pipes' vertices and its junctions' centres.
+        ' The selection's extent: its pipes' vertices, its junctions' centres and its annotations' corners.
         MaxCornerLeft = Single.MaxValue
         MaxCornerTop = Single.MaxValue
         MaxCornerRight = Single.MinValue
@@ -109,6 +109,14 @@ Partial Module WORKMOD
             MaxCornerRight = Math.Max(MaxCornerRight, MyJunction.CenterX)
             MaxCornerTop = Math.Min(MaxCornerTop, MyJunction.CenterY)
             MaxCornerBottom = Math.Max(MaxCornerBottom, MyJunction.CenterY)
+        Next
+        For ControlLoop = 1 To NumberSelectedAnnotations
+            CrtAnnotation = AnnotationMgr.Item(SelectAnnotationArray(ControlLoop))
+            MaxCornerLeft = Math.Min(MaxCornerLeft, Math.Min(CrtAnnotation.X1, CrtAnnotation.X2))
+            MaxCornerRight = Math.Max(MaxCornerRight, Math.Max(CrtAnnotation.X1, CrtAnnotation.X2))
+            MaxCornerTop = Math.Min(MaxCornerTop, Math.Min(CrtAnnotation.Y1, CrtAnnotation.Y2))
+            MaxCornerBottom = Math.Max(MaxCornerBottom, Math.Max(CrtAnnotation.Y1, CrtAnnotation.Y2))
+            CrtAnnotation = Nothing
         Next
         MyComponent = Nothing
         MyJunction = Nothing
@@ -206,15 +214,12 @@ Partial Module WORKMOD
             'construct Local copies
             TempX = -Direction * DeltaY   'negative due to mirror image nature of Y axis
             TempY = Direction * DeltaX
-            'apply to output worl coordinates
-            CrtAnnotation.X1 = RotateCenterX + TempX
-            CrtAnnotation.X2 = RotateCenterX + TempX
-            CrtAnnotation.Y1 = RotateCenterY + TempY
-            CrtAnnotation.Y2 = RotateCenterY + TempY
-            CrtAnnotation.LineX1 = RotateCenterX + TempX
-            CrtAnnotation.LineX2 = RotateCenterX + TempX
-            CrtAnnotation.LineY1 = RotateCenterY + TempY
-            CrtAnnotation.LineY2 = RotateCenterY + TempY
+            'apply to output worl coordinates: X1 and Y1 move the box, its size kept, and its line's
+            'start follows it; the line's other end moves with it
+            CrtAnnotation.X1 = CrtAnnotation.X1 + TempX - DeltaX
+            CrtAnnotation.Y1 = CrtAnnotation.Y1 + TempY - DeltaY
+            CrtAnnotation.LineX2 = CrtAnnotation.LineX2 + TempX - DeltaX
+            CrtAnnotation.LineY2 = CrtAnnotation.LineY2 + TempY - DeltaY
 
             'Mark the boundaries
             'X distance
@@ -292,17 +297,10 @@ Partial Module WORKMOD
             For ControlLoop = 1 To NumberSelectedAnnotations
                 AnnotationIndex = SelectAnnotationArray(ControlLoop)
                 CrtAnnotation = AnnotationMgr.Annotation(AnnotationIndex)
-                'X distance
+                'X1 and Y1 move the box, its size kept, and its line's start follows it
                 CrtAnnotation.X1 = CrtAnnotation.X1 + MaxCornerLeft - MaxCornerRight
-                CrtAnnotation.X2 = CrtAnnotation.X2 + MaxCornerLeft - MaxCornerRight
-                'Y distance
                 CrtAnnotation.Y1 = CrtAnnotation.Y1 + MaxCornerTop - MaxCornerBottom
-                CrtAnnotation.Y2 = CrtAnnotation.Y2 + MaxCornerTop - MaxCornerBottom
-                'Just in case, mark the lines too (these are off screen false midpoint markers)
-                'They help the system be consistant
-                CrtAnnotation.LineX1 = CrtAnnotation.LineX1 + MaxCornerLeft - MaxCornerRight
                 CrtAnnotation.LineX2 = CrtAnnotation.LineX2 + MaxCornerLeft - MaxCornerRight
-                CrtAnnotation.LineY1 = CrtAnnotation.LineY1 + MaxCornerTop - MaxCornerBottom
                 CrtAnnotation.LineY2 = CrtAnnotation.LineY2 + MaxCornerTop - MaxCornerBottom
                 CrtAnnotation = Nothing
             Next
@@ -433,10 +431,12 @@ GetOutNow:
         FORMWorkspace.DiagramWS.Grid.Visible = True  'The grid is always visible.  We use line style to sace off
         FORMWorkspace.DiagramWS.RENVEVIAGridLineColor = WorkspacePref.GridColor
         If State Then
-            ' -1 marks a style that was never set. It becomes 0 and the line style, so later calls
-            ' take the Else branch.
+            ' -1 marks a style that was never set. It becomes 0, which, like a stored 0 (Solid), shows
+            ' the line style.
             If WorkspacePref.GridLineStyle = -1 Then     'On first load we need to set a default
                 WorkspacePref.GridLineStyle = 0
+                FORMWorkspace.DiagramWS.GridStyle = GoViewGridStyle.Line
+            ElseIf WorkspacePref.GridLineStyle = 0 Then
                 FORMWorkspace.DiagramWS.GridStyle = GoViewGridStyle.Line
             Else
                 ' The stored integer is assigned straight to the GoDiagram style enum, which
@@ -509,8 +509,8 @@ GetOutNow:
         Else
             SearchString = "J" & ToSTR(ObjTag)
         End If
-        ' CompareMethod.Text matches without regard to case, so "p5" in the string counts as "P5".
-        If InStr(LocalClosedByString, SearchString, CompareMethod.Text) > 0 Then
+        ' The match ignores case, so "p5" in the string counts as "P5".
+        If System.Text.RegularExpressions.Regex.IsMatch(If(LocalClosedByString, ""), SearchString & "(?!\d)", System.Text.RegularExpressions.RegexOptions.IgnoreCase) Then
             Return True
         Else
             Return False
@@ -676,6 +676,7 @@ GetOutNow:
         outd = "<b>" & ToUpperAFT(pipe.NumberAndName(True, 3, False)).Replace("(", "- ").Replace(")", "") 'Remove  the duplicate info for infofathom
         If EXE_Mode Then
             'Do not show object index
+            outd = outd & "</b>"
         Else
             ' The object index is added only outside EXE_Mode.
             outd = outd & "</b> (" & pipe.PipeIndex & ")"
