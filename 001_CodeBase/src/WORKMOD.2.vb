@@ -194,7 +194,7 @@ ByVal align As AlignObjectsEnum, Diagram As AFTDiagram)
                         dy = a.bottom - gopipe.RealLink.Top - gopipe.RealLink.Height
                         doMove(Diagram, gopipe, New PointF(gopipe.RealLink.Left, gopipe.RealLink.Top + dy))
                     Case AlignObjectsEnum.Centers
-                        dx = (Diagram.RENVEVIABoundsSelectedPipes.Right - a.Left) / 2 + a.Left
+                        dx = (a.Right - a.Left) / 2 + a.Left
                         ' The pipe's horizontal centre is placed on dx, so its left edge goes to
                         ' dx minus half its width.
                         doMove(Diagram, gopipe, New PointF(dx - gopipe.RealLink.Width / 2, gopipe.RealLink.Top))
@@ -202,7 +202,7 @@ ByVal align As AlignObjectsEnum, Diagram As AFTDiagram)
                         dx = gopipe.RealLink.Left - a.Left
                         doMove(Diagram, gopipe, New PointF(gopipe.RealLink.Left - dx, gopipe.RealLink.Top))
                     Case AlignObjectsEnum.Middles
-                        dy = (Diagram.RENVEVIABoundsSelectedPipes.bottom - a.Top) / 2 + a.Top
+                        dy = (a.bottom - a.Top) / 2 + a.Top
                         doMove(Diagram, gopipe, New PointF(gopipe.RealLink.Left, dy - gopipe.RealLink.Height / 2))
                     Case AlignObjectsEnum.Rights
                         dx = a.Right - gopipe.RealLink.Left - gopipe.RealLink.Width
