@@ -565,7 +565,7 @@ Partial Module WORKMOD
                 PipeNumber = SelectPipeArray(Index)
             End If
             With PipeObj(PipeNumber)
-                StartOK = .SetConnectedJcts(True)
+                If .SetConnectedJcts(True) Then StartOK = True
                 NewStartPipe = .IsPipeDefined(True)
 
                 'setting ModelStatus for new pipe
@@ -583,8 +583,8 @@ Partial Module WORKMOD
         Next Index
 
         If doModelStatus Then
-            ' StartOK is overwritten for each pipe, so only the last pipe processed decides
-            ' whether SetModelStatus runs. With no pipes to process it stays 0 and nothing runs.
+            ' StartOK is set once any pipe processed needs it, so SetModelStatus runs if any
+            ' pipe asks for it. With no pipes to process it stays 0 and nothing runs.
             If StartOK Then
                 Call SetModelStatus(False, False, True)
             End If
