@@ -376,6 +376,7 @@ Partial Module WORKMOD
 
 			If GeneralDebugFlag = gendebugEnum.gendebugSpecWinClose Then WriteDebugLineToFile("  Setting JctForm = nothing", 0, "", 1, 0, False)
 
+			CType(JctForm, Form).Dispose()
 			JctForm = Nothing
 
 			If GeneralDebugFlag = gendebugEnum.gendebugSpecWinClose Then WriteDebugLineToFile("  Setting specific form = nothing", 0, "", 1, 0, False)
