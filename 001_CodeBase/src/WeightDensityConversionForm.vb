@@ -103,7 +103,7 @@ Friend Class WeightDensityConversionForm
     End Sub
 
     Private Sub CheckCalcEnabled()
-        If CSingle(TXT_ID.Text) > 0 And CSingle(TXT_OD.Text) > 0 And CSingle(TXT_UnitWeight.Text) > 0 Then
+        If IsNumeric(TXT_ID.Text) AndAlso IsNumeric(TXT_OD.Text) AndAlso IsNumeric(TXT_UnitWeight.Text) AndAlso CSingle(TXT_ID.Text) > 0 AndAlso CSingle(TXT_OD.Text) > 0 AndAlso CSingle(TXT_UnitWeight.Text) > 0 Then
             BTN_Convert.Enabled = True
         Else
             BTN_Convert.Enabled = False
