@@ -429,9 +429,8 @@ Partial Module WORKMOD
 
         For i = 1 To NumberSelectedPipes
             P = SelectPipeArray(i)
-            ' A pipe that is already locked is left locked, so a zero LockFlag unlocks only
-            ' junctions and annotations.
-            If PipeObj(P).Locked = True Then
+            ' A pipe already in the requested state is left as it is.
+            If PipeObj(P).Locked = CBool(LockFlag) Then
             Else
                 PipeObj(P).Locked = CBool(LockFlag)
             End If
