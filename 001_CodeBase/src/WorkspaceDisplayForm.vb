@@ -126,8 +126,8 @@ Partial Friend Class WorkspaceDisplayForm
     End Sub
 
     ''' <summary>
-    ''' Writes the marker column of each pipe back to its ShowOnWorkspace. Closes the form
-    ''' afterwards.
+    ''' Writes the marker column of each pipe and junction back to its ShowOnWorkspace. Closes the
+    ''' form afterwards.
     ''' </summary>
     Private Sub BTN_OK_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_OK.Click
         Dim Ival As Integer
@@ -167,6 +167,19 @@ Partial Friend Class WorkspaceDisplayForm
             WhichIcon = CountTabs(Name_Renamed)
             cJct = JctObj(ListValue)
             Response = cJct.ShowOnWorkspace
+            ' Columns 0 to 3 map to ShowAsIcon, ShowAsIconYellow, ShowAsIconRed and NeverShow.
+            If WhichIcon = 0 Then
+                If cJct.ShowOnWorkspace <> eShowOnWorkspace.ShowAsIcon Then cJct.ShowOnWorkspace = eShowOnWorkspace.ShowAsIcon
+            ElseIf WhichIcon = 1 Then
+                If cJct.ShowOnWorkspace <> eShowOnWorkspace.ShowAsIconYellow Then cJct.ShowOnWorkspace = eShowOnWorkspace.ShowAsIconYellow
+            ElseIf WhichIcon = 2 Then
+                If cJct.ShowOnWorkspace <> eShowOnWorkspace.ShowAsIconRed Then cJct.ShowOnWorkspace = eShowOnWorkspace.ShowAsIconRed
+            ElseIf WhichIcon = 3 Then
+                If cJct.ShowOnWorkspace <> eShowOnWorkspace.NeverShow Then
+                    cJct.ShowOnWorkspace = eShowOnWorkspace.NeverShow
+                    Call SwitchAndDeleteLabel(ListValue)
+                End If
+            End If
             cJct = Nothing
         Next Index
         Me.Close()
@@ -336,12 +349,12 @@ Partial Friend Class WorkspaceDisplayForm
             For ListIndex = 0 To .LST_ShowPipes.AFTList.Count - 1
                 ListValue = .LST_ShowPipes.AFTList.Item(ListIndex).Value
                 ListIndex2 = LST_ShowPipes.AFTListGetIndex(ListValue)
-                .LST_ShowPipes.SetItemChecked(ListIndex2, (LST_ShowPipes.GetSelected(ListIndex)))
+                .LST_ShowPipes.SetItemChecked(ListIndex, (LST_ShowPipes.GetSelected(ListIndex2)))
             Next ListIndex
             System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
             SpecialSelect.ShowDialog()
             ' A cancelled dialog leaves this list's selection untouched.
-            If SpecialSelect.Cancelled = True Then Exit Sub
+            If SpecialSelect.Cancelled = True Then SpecialSelect.Dispose() : Exit Sub
             LST_ShowPipes.Visible = False
             ' Items are matched by Value through AFTListGetIndex, not by position, since the two
             ' lists' indexes are not assumed to agree.
@@ -350,7 +363,6 @@ Partial Friend Class WorkspaceDisplayForm
                 ListIndex2 = LST_ShowPipes.AFTListGetIndex(ListValue)
                 LST_ShowPipes.SetSelected(ListIndex2, .LST_ShowPipes.GetItemChecked(ListIndex))
             Next ListIndex
-            LST_ShowPipes.SelectedIndex = -1
             LST_ShowPipes.Visible = True
         End With
         SpecialSelect.Close()
@@ -384,11 +396,11 @@ Partial Friend Class WorkspaceDisplayForm
             For ListIndex = 0 To .LST_ShowJcts.AFTList.Count - 1
                 ListValue = .LST_ShowJcts.AFTList.Item(ListIndex).Value
                 ListIndex2 = LST_ShowJcts.AFTListGetIndex(ListValue)
-                .LST_ShowJcts.SetItemChecked(ListIndex2, (LST_ShowJcts.GetSelected(ListIndex)))
+                .LST_ShowJcts.SetItemChecked(ListIndex, (LST_ShowJcts.GetSelected(ListIndex2)))
             Next ListIndex
             System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
             SpecialSelect.ShowDialog()
-            If SpecialSelect.Cancelled = True Then Exit Sub
+            If SpecialSelect.Cancelled = True Then SpecialSelect.Dispose() : Exit Sub
             LST_ShowJcts.Visible = False
             ' Items are matched by Value as in the pipe version.
             For ListIndex = 0 To .LST_ShowJcts.AFTList.Count - 1
@@ -396,7 +408,6 @@ Partial Friend Class WorkspaceDisplayForm
                 ListIndex2 = LST_ShowJcts.AFTListGetIndex(ListValue)
                 LST_ShowJcts.SetSelected(ListIndex2, .LST_ShowJcts.GetItemChecked(ListIndex))
             Next ListIndex
-            LST_ShowJcts.SelectedIndex = -1
             LST_ShowJcts.Visible = True
         End With
         SpecialSelect.Close()
