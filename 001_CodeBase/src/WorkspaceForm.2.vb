@@ -152,8 +152,8 @@ Partial Friend Class WorkspaceForm
                     FORMMenus.tb_File_LoadBackgroundPicture.Text = LanguageObj.GetLangString(GlobalMod.LangGroupEnum.langgroupMENUS, "&Load Background Picture...", "", "", "", "")
                 Else
                     prevVal = mvarbackgroundPicturePath
-                    ' The new path is stored before the load is tried. If the load fails, the path
-                    ' stays set while BackgroundPictureExists is False.
+                    ' The new path is stored before the load is tried. If the load fails, the
+                    ' picture is unloaded, so no picture is shown or recorded.
                     mvarbackgroundPicturePath = Value
 
                     Try
@@ -173,14 +173,14 @@ Partial Friend Class WorkspaceForm
                         MsgBox("There was a problem loading the background image. " & _
                                vbCrLf & " File Not Found: " & fileNotFound.Message, MsgBoxStyle.OkOnly, AFTAppName)
 
-                        BackgroundPictureExists = False
+                        BackgroundPicturePath = ""
                     Catch ex As Exception
                         MsgBox("There was a problem loading the background image. " & _
                                vbCrLf & " It may be too large or the wrong file type." & _
                                vbCrLf & vbCrLf & _
                                "Try making your background image smaller and then rescale the image under tools-->Options", MsgBoxStyle.OkOnly, AFTAppName)
 
-                        BackgroundPictureExists = False
+                        BackgroundPicturePath = ""
                     End Try
                 End If
 
@@ -215,6 +215,7 @@ Partial Friend Class WorkspaceForm
             .ShowDataWithArray(CInt(tpos.X + 4), CInt(tpos.Y + 4), Info, NumInfoPoints, True, True)
         End With
         frmInfo.ShowDialog()
+        frmInfo.Dispose()
     End Sub
 
     Friend Sub BTN_CloseWizard_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
