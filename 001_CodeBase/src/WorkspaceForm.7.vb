@@ -127,6 +127,7 @@ Partial Friend Class WorkspaceForm
             UpdateWorkspaceJunctionIcons()
             UpdateJctImages()
         End If
+        frm_IconChange.Dispose()
 
 
     End Sub
@@ -494,7 +495,7 @@ Partial Friend Class WorkspaceForm
         ' The pick box spans DocPoint -4 to +2 on each axis. A click at (100,100) tests (96,96) to
         ' (102,102).
         gRect = New RectangleF(DiagramRenumber.LastInput.DocPoint - New SizeF(4, 4), New SizeF(6, 6))
-        ' Only selectable objects that lie wholly inside the box are returned, at most 10 of them.
+        ' Only selectable objects with any part inside the box are returned, at most 10 of them.
         gcol = CType(DiagramRenumber.Observed.PickObjectsInRectangle(True, True, gRect, GoPickInRectangleStyle.AnyContained, Nothing, 10), GoCollection)
         ' When several objects of one kind are hit, the last one returned wins.
         For Each obj In gcol
