@@ -352,6 +352,8 @@ Partial Friend Class WorkspaceForm
         'Setting the two notification strings to null
         JunctionMovedNotificationString = Nothing
         DataConversionErrorString = Nothing
+        ' No file placed yet in this import: GISPlaceJunctions then takes its own file's scale.
+        WorkspaceScalingFactor = 0
 
         ProgressBarForm.SetUpProgressBarForm("Importing GIS Files", "Importing " & NumberOfFilesLoaded & " out of " & TotalNumberOfFiles & " GIS files...", 100)
 
@@ -386,6 +388,7 @@ Partial Friend Class WorkspaceForm
             End With
             JunctionMovedNotification.StartPosition = FormStartPosition.CenterParent
             JunctionMovedNotification.ShowDialog(Me)
+            JunctionMovedNotification.Dispose()
         End If
 
         If DataConversionErrorString IsNot Nothing Then
@@ -398,6 +401,7 @@ Partial Friend Class WorkspaceForm
             End With
             DataConversionErrorNotification.StartPosition = FormStartPosition.CenterParent
             DataConversionErrorNotification.ShowDialog(Me)
+            DataConversionErrorNotification.Dispose()
         End If
     End Sub
 
@@ -414,9 +418,9 @@ Partial Friend Class WorkspaceForm
         FormProgressBar.ChangeProgressBarMaxValue(NumberOfPoints)
 
         WorkspaceScalingFactor = EGISWrapperPipes.WorkspaceScalingFactor
-        ' These fields are shared with GISPlaceJunctions. A junction file only lines up with the
-        ' pipes if a pipe file was placed earlier in the same import, because junctions reuse
-        ' these values instead of their own wrapper's.
+        ' These fields are shared with GISPlaceJunctions. Junctions reuse them when a file was
+        ' placed earlier in the same import, so they line up with it; a junction file placed
+        ' first sets them from its own wrapper.
         XOffset = EGISWrapperPipes.XOffset * WorkspaceScalingFactor - 500
         YOffset = EGISWrapperPipes.YOffset * WorkspaceScalingFactor + 500
 
@@ -577,6 +581,12 @@ Partial Friend Class WorkspaceForm
         Dim NumberOfPoints As Double = EGISWrapperJunctions.GetTotalNumberOfPoints
         Dim CurrentNumberOfPoints As Integer = 0
         FormProgressBar.ChangeProgressBarMaxValue(NumberOfPoints)
+
+        If WorkspaceScalingFactor = 0 Then
+            WorkspaceScalingFactor = EGISWrapperJunctions.WorkspaceScalingFactor
+            XOffset = EGISWrapperJunctions.XOffset * WorkspaceScalingFactor - 500
+            YOffset = EGISWrapperJunctions.YOffset * WorkspaceScalingFactor + 500
+        End If
 
         For Each Item As ShapeData In EGISWrapperJunctions.GetShapes
             DiagramWS.GridSnapDrag = GoViewSnapStyle.None
