@@ -658,7 +658,7 @@
     '
     Me.SB_PipeInfo.Alignment = DevExpress.XtraBars.BarItemLinkAlignment.Right
     Me.SB_PipeInfo.Id = 7
-    Me.SB_PipeInfo.ImageOptions.Image = My.Resources.Resources.Junction_32
+    Me.SB_PipeInfo.ImageOptions.Image = My.Resources.Resources.pipe_vertical_B
     Me.SB_PipeInfo.Name = "SB_PipeInfo"
     Me.SB_PipeInfo.PaintStyle = DevExpress.XtraBars.BarItemPaintStyle.CaptionGlyph
     Me.SB_PipeInfo.Visibility = DevExpress.XtraBars.BarItemVisibility.Never
@@ -676,7 +676,7 @@
     '
     Me.SB_JunctionInfo.Alignment = DevExpress.XtraBars.BarItemLinkAlignment.Right
     Me.SB_JunctionInfo.Id = 9
-    Me.SB_JunctionInfo.ImageOptions.Image = My.Resources.Resources.pipe_vertical_B
+    Me.SB_JunctionInfo.ImageOptions.Image = My.Resources.Resources.Junction_32
     Me.SB_JunctionInfo.Name = "SB_JunctionInfo"
     Me.SB_JunctionInfo.PaintStyle = DevExpress.XtraBars.BarItemPaintStyle.CaptionGlyph
     Me.SB_JunctionInfo.Size = New System.Drawing.Size(0, 16)

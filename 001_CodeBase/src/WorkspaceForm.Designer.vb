@@ -1185,7 +1185,7 @@ Partial Class WorkspaceForm
         'SB_PipeInfo
         '
         Me.SB_PipeInfo.Name = "SB_PipeInfo"
-        Me.SB_PipeInfo.SmallImage = My.Resources.Resources.Junction_32
+        Me.SB_PipeInfo.SmallImage = My.Resources.Resources.pipe_vertical_B
         '
         'RibbonSeparator4
         '
@@ -1194,7 +1194,7 @@ Partial Class WorkspaceForm
         'SB_JunctionInfo
         '
         Me.SB_JunctionInfo.Name = "SB_JunctionInfo"
-        Me.SB_JunctionInfo.SmallImage = My.Resources.Resources.pipe_vertical_B
+        Me.SB_JunctionInfo.SmallImage = My.Resources.Resources.Junction_32
         '
         'DiagramRenumber
         '
