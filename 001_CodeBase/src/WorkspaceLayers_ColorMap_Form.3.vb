@@ -388,7 +388,7 @@ Partial Friend Class WorkspaceLayers_ColorMap_Form
     End Sub
 
     Private Sub GRD_ColorMap_AfterEdit(sender As Object, e As RowColEventArgs) Handles GRD_ColorMap.AfterEdit
-        If GRD_ColorMap.Rows >= 1 Then
+        If GRD_ColorMap.Rows > 2 Then
             BTN_ReverseColorSpread.Enabled = True
         Else
             BTN_ReverseColorSpread.Enabled = False
@@ -400,7 +400,7 @@ Partial Friend Class WorkspaceLayers_ColorMap_Form
         'COMMENTS: Activates when a cell button is clicked
         'PARAMETERS: NA
         'RETURNS: NA
-        Dim ColorDialogBox As New ColorDialog
+        Using ColorDialogBox As New ColorDialog
         Dim Response As DialogResult
 
         '************* Has the color changed from another color
@@ -447,6 +447,7 @@ Partial Friend Class WorkspaceLayers_ColorMap_Form
                 End If
             End If
         End With
+        End Using
 
     End Sub
     Private Sub ButtonGenerateColorMap_Click(sender As Object, e As EventArgs) Handles BTN_GenerateColorMap.Click
