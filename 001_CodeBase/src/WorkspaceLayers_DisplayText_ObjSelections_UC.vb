@@ -194,9 +194,9 @@ Public Class WorkspaceLayers_DisplayText_ObjSelections_UC
                 If CHK_MatchConnectedObjects.Checked Then
                     Node.Checked = True
                 Else
-                    ' This indexer throws if DisplayTextSpecByLayer has no entry for the layer.
+                    ' A layer with no DisplayTextSpecByLayer entry leaves the row unchecked.
                     ' The caller only checks ContainsKey before reading the match flag.
-                    If Workspace_Layers_Module.DisplayTextSpecByLayer(CurrentLayerRow.LayerID).AppliedPipeTags.ContainsKey(PipeObj(P).Number) Then
+                    If Workspace_Layers_Module.DisplayTextSpecByLayer.ContainsKey(CurrentLayerRow.LayerID) AndAlso Workspace_Layers_Module.DisplayTextSpecByLayer(CurrentLayerRow.LayerID).AppliedPipeTags.ContainsKey(PipeObj(P).Number) Then
                         Node.Checked = True
                     End If
                 End If
@@ -288,7 +288,7 @@ Public Class WorkspaceLayers_DisplayText_ObjSelections_UC
                 If CHK_MatchConnectedObjects.Checked Then
                     Node.Checked = True
                 Else
-                    If Workspace_Layers_Module.DisplayTextSpecByLayer(CurrentLayerRow.LayerID).AppliedJctTags.ContainsKey(JctObj(j).Number) Then
+                    If Workspace_Layers_Module.DisplayTextSpecByLayer.ContainsKey(CurrentLayerRow.LayerID) AndAlso Workspace_Layers_Module.DisplayTextSpecByLayer(CurrentLayerRow.LayerID).AppliedJctTags.ContainsKey(JctObj(j).Number) Then
                         Node.Checked = True
                     End If
                 End If
@@ -755,7 +755,7 @@ Public Class WorkspaceLayers_DisplayText_ObjSelections_UC
         If e.Node Is hovernode Then
             e.Appearance.BackColor = Color.FromArgb(229, 241, 249)
         Else
-            If Not e.Node.IsSelected Then e.Appearance.BackColor = Color.White
+            If Not e.Node.IsSelected AndAlso Index <> 0 Then e.Appearance.BackColor = Color.White
         End If
 
 
