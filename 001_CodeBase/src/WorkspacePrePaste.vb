@@ -76,11 +76,11 @@ Public Class WorkspacePrePaste
 
         DeltaX = RENVEVIABounds.Left Mod Selection.View.GridCellSize.Width + Selection.View.GridCellSize.Width
 
-        DeltaY = RENVEVIABounds.Top Mod Selection.View.GridCellSize.Height + Selection.View.GridCellSize.Width
+        DeltaY = RENVEVIABounds.Top Mod Selection.View.GridCellSize.Height + Selection.View.GridCellSize.Height
 
         OriginalLocation = New PointF(RENVEVIABounds.Left, RENVEVIABounds.Top)
 
-        RENVEVIABoundsBox = New RectangleF(RENVEVIABounds.Left - DeltaX, RENVEVIABounds.Top - DeltaY, (RENVEVIABounds.Right - (RENVEVIABounds.Left - DeltaX)) + Selection.View.GridCellSize.Width, (RENVEVIABounds.bottom - (RENVEVIABounds.Top - DeltaX)) + Selection.View.GridCellSize.Height)
+        RENVEVIABoundsBox = New RectangleF(RENVEVIABounds.Left - DeltaX, RENVEVIABounds.Top - DeltaY, (RENVEVIABounds.Right - (RENVEVIABounds.Left - DeltaX)) + Selection.View.GridCellSize.Width, (RENVEVIABounds.bottom - (RENVEVIABounds.Top - DeltaY)) + Selection.View.GridCellSize.Height)
 
         For Each o As GoObject In Selection
 
@@ -339,6 +339,7 @@ Public Class WorkspacePrePaste
         NewPen.Width = 2
 
         g.DrawRectangle(NewPen, Bounds.X, Bounds.Y, Bounds.Width, Bounds.Height)
+        NewPen.Dispose()
 
         Dim hb1 As New Drawing2D.HatchBrush(Drawing2D.HatchStyle.Percent20, ColorCurrent, Color.Transparent)
         Dim hb2 As New Drawing2D.HatchBrush(Drawing2D.HatchStyle.Percent25, ColorCurrent, Color.Transparent)
@@ -348,6 +349,8 @@ Public Class WorkspacePrePaste
         Else
             g.FillRectangle(hb2, Bounds.X, Bounds.Y, Bounds.Width, Bounds.Height)
         End If
+        hb1.Dispose()
+        hb2.Dispose()
 
         ' Base paint comes last so the image and buttons draw over the hatch.
         MyBase.Paint(g, view)
