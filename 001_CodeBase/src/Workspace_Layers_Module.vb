@@ -991,8 +991,9 @@ Module Workspace_Layers_Module
             WorkspaceLayersDS.LayerSettingPipesJunctionsCombined.AcceptChanges()
 
         Catch ex As Exception
+            MsgBox(ex.ToString)
         Finally
-            ' Errors in the pass are caught without a message. This line still runs, so the
+            ' Errors in the pass are shown in a message. This line still runs, so the
             ' document is not left suspended.
             FORMWorkspace.DiagramWS.Document.SuspendsUpdates = False
             FORMWorkspace.DiagramWS.Invalidate()
@@ -1214,6 +1215,7 @@ Module Workspace_Layers_Module
         Else
             Return ParamValidEnum.ParamInvalid
         End If
+        Return ParamValidEnum.ParamInvalid
     End Function
 
     ''' <summary>
@@ -2918,8 +2920,8 @@ Module Workspace_Layers_Module
         If ConvertStat > 0 Then
             NextPresetID = CInt(ConvertString)
         Else
-            ' A file without this key sets the counter to 0.
-            NextPresetID = 0
+            ' A file without this key sets the counter to 1.
+            NextPresetID = 1
         End If
         GetInputLine("NumberOfSnapshots", ConvertStat, ConvertString, ErrLocation)
         If ConvertStat > 0 Then
