@@ -26,10 +26,11 @@ Partial Public Class Workspace_Layers_PipeJunction_UC
         Dim SpecialForm As New SelectSpecialForm()
         ' Object type 2 limits the dialog to pipes, matching the pipe type code in the layer rows.
         SpecialForm.AllowOnlyObjType = 2
-        ' Positions are matched one to one: tree row j sets list item j. The tree is sorted by
-        ' name at load, so both must list the same objects in the same order.
-        For j As Integer = 0 To TreeList_Pipes.Nodes.Count - 1
-            If TreeList_Pipes.Nodes(j).Selected = True Then 'Selected
+        ' Each list item is matched to its tree node by the Index field value, so rows for tags of
+        ' other scenarios or a sort by another column do not shift which items are checked.
+        For j As Integer = 0 To SpecialForm.LST_ShowPipes.AFTList.Count - 1
+            Dim node As TreeListNode = TreeList_Pipes.FindNodeByFieldValue("Index", SpecialForm.LST_ShowPipes.AFTListGetValue(SpecialForm.LST_ShowPipes.Items(j).Name))
+            If node IsNot Nothing AndAlso node.Selected = True Then 'Selected
                 SpecialForm.LST_ShowPipes.SetItemChecked(j, True)
             Else
                 SpecialForm.LST_ShowPipes.SetItemChecked(j, False)
@@ -63,8 +64,9 @@ Partial Public Class Workspace_Layers_PipeJunction_UC
         ' Object type 1 limits the dialog to junctions.
         SpecialForm.AllowOnlyObjType = 1
 
-        For j As Integer = 0 To TreeList_Jcts.Nodes.Count - 1
-            If TreeList_Jcts.Nodes(j).Selected = True Then 'Selected
+        For j As Integer = 0 To SpecialForm.LST_ShowJcts.AFTList.Count - 1
+            Dim node As TreeListNode = TreeList_Jcts.FindNodeByFieldValue("Index", SpecialForm.LST_ShowJcts.AFTListGetValue(SpecialForm.LST_ShowJcts.Items(j).Name))
+            If node IsNot Nothing AndAlso node.Selected = True Then 'Selected
                 SpecialForm.LST_ShowJcts.SetItemChecked(j, True)
             Else
                 SpecialForm.LST_ShowJcts.SetItemChecked(j, False)
