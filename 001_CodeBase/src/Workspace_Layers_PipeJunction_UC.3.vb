@@ -556,7 +556,7 @@ Partial Public Class Workspace_Layers_PipeJunction_UC
         If e.Node Is hovernode Then
             e.Appearance.BackColor = Color.FromArgb(229, 241, 249)
         Else
-            If e.Node.IsSelected = False Then
+            If e.Node.IsSelected = False AndAlso Index <> 0 Then
                 e.Appearance.BackColor = Color.White
             End If
 
