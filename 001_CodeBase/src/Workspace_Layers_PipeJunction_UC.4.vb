@@ -284,7 +284,7 @@ Partial Public Class Workspace_Layers_PipeJunction_UC
     Private Sub btn_Defaults_Click(sender As Object, e As EventArgs) Handles btn_Defaults.Click
         ' The split menu opens aligned with the button's left edge and 6 pixels higher than the
         ' computed point.
-        btn_Defaults.SplitMenuStrip.Show(New Point(btn_Defaults.PointToScreen(New Point(0, 0)).X, btn_Defaults.PointToScreen(New Point(0, btn_Defaults.Bottom)).Y - 6))
+        btn_Defaults.SplitMenuStrip.Show(New Point(btn_Defaults.PointToScreen(New Point(0, 0)).X, btn_Defaults.PointToScreen(New Point(0, btn_Defaults.Height)).Y - 6))
     End Sub
 
 
