@@ -174,9 +174,11 @@ Public Class Workspace_Layers_Setup_Form
                 GRP_AnnotationsDrawings.Visible = True
             Case LayerCategoryEnum.ColorResultsAnimations
                 OpenToSection = CurrentControlEnum.ColorMap
+                AccordionControl.Tag = ACC_ColorMap
                 GRP_ColorMap.Visible = True
             Case LayerCategoryEnum.ScenarioComparison
                 OpenToSection = CurrentControlEnum.ScenarioComparison
+                AccordionControl.Tag = ACC_ScenarioComparison
                 GRP_ScenarioComparison.Visible = True
             Case Else
                 'This is a general settings layer; maybe don't show any analysis specific setups in the future
@@ -196,7 +198,17 @@ Public Class Workspace_Layers_Setup_Form
         ' The designer places PNL_TitleSeparator here, so the first Clear removes it too. Adding a
         ' control to a new parent takes it out of the old one, so from then on it moves into each
         ' new panel.
+        Dim OldControls As New List(Of Control)
+        For Each OldControl As Control In PNL_SectionUCSpace.Controls
+            OldControls.Add(OldControl)
+        Next
         PNL_SectionUCSpace.Controls.Clear()
+        For Each OldControl As Control In OldControls
+            If OldControl IsNot UC_PipeJunctions AndAlso OldControl IsNot PNL_TitleSeparator Then
+                OldControl.Controls.Remove(PNL_TitleSeparator)
+                OldControl.Dispose()
+            End If
+        Next
 
         'Add the user control for the selected section
         Select Case CurrentControl
