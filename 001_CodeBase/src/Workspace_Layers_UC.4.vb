@@ -515,7 +515,7 @@ Partial Public Class Workspace_Layers_UC
                     'Place top of form near color map layers
                     frmWorkspaceLayersSetup.Top = Me.PointToScreen(New Point(0, pnlLayerGroup.Top)).Y + 50
                 Else
-                    frmWorkspaceLayersSetup.Top = Me.PointToScreen(New Point(0, Me.Bottom)).Y - frmWorkspaceLayersSetup.Height
+                    frmWorkspaceLayersSetup.Top = Me.PointToScreen(New Point(0, Me.ClientSize.Height)).Y - frmWorkspaceLayersSetup.Height
                 End If
 
                 frmWorkspaceLayersSetup.Left = Me.PointToScreen(New Point(0, 0)).X - frmWorkspaceLayersSetup.Width
