@@ -77,7 +77,6 @@ Partial Public Class Workspace_Layers_UC
                             Else
                                 SetNodePencilIcon(newNode, 2)
                             End If
-                        End If
 
                         ' Each saved preset holds one entry per layer ID, so the new layer is
                         ' added to every preset with both state flags False. Dictionary.Add throws
@@ -92,6 +91,7 @@ Partial Public Class Workspace_Layers_UC
                             ' because IndexOf returns -1 otherwise and Item(-1) throws.
                             LayerSnapshotList.Item(SSIndex) = SS
                         Next
+                        End If
 
                         LayerUpdateSelectedTextParameters(LayerDisplayTextSyncType.CurrentSelectedParameters, -999, False, False)
                     End If
@@ -474,8 +474,8 @@ Partial Public Class Workspace_Layers_UC
                 ttText = "When the pencil icon is enabled, newly created objects will be made visible on the layer."
             End If
         End If
-        ' Every hit on a node with a layer row gets a tooltip. ttText stays Nothing where no
-        ' branch matched.
+        ' A hit on a node with a layer row gets a tooltip only when a branch set ttText.
+        If ttText Is Nothing Then Return
         Dim ttStruct = New SuperToolTip
         Dim item1 As New ToolTipItem
         item1.Text = ttText

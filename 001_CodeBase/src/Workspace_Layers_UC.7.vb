@@ -34,6 +34,8 @@ Partial Public Class Workspace_Layers_UC
             Case cl_LoadPreset.Name
                 tooltipStr = "Load Layer Preset"
         End Select
+        ' Other columns, such as the preset name, get no tooltip.
+        If tooltipStr Is Nothing Then Exit Sub
 
         Dim stt As New SuperToolTip()
         Dim item As New ToolTipItem()
