@@ -15,6 +15,7 @@ Partial Public Class Workspace_Layers_UC
         Dim Info As Object = New TreeListCellToolTipInfo(thisHitInfo.Node, thisHitInfo.Column, Nothing)
         ' No node under the cursor means no tooltip.
         If Info.Node Is Nothing Then Exit Sub
+        If thisHitInfo.Column Is Nothing Then Exit Sub
 
         Select Case thisHitInfo.Column.Name
             Case cl_WSLocation.Name
@@ -266,9 +267,10 @@ Partial Public Class Workspace_Layers_UC
     End Function
 
     Private Sub BTN_OpenImportAssistant_Click(sender As Object, e As EventArgs) Handles BTN_OpenImportAssistant.Click
-        Dim Form As New WorkspaceLayers_Import_Form
-        ' Modal, owned by FORMMDI.
-        Form.ShowDialog(FORMMDI)
+        Using Form As New WorkspaceLayers_Import_Form
+            ' Modal, owned by FORMMDI.
+            Form.ShowDialog(FORMMDI)
+        End Using
     End Sub
 
     Friend Sub ShowAllObjsLayerOnly()
