@@ -53,8 +53,9 @@ Public Class WrkspaceRenumberUC
             ' "1".
             If .Text.Length = 0 Then
             Else
-                If CInt(.Text) > 99999 Then .Text = 99999
-                If CInt(.Text) < 1 Then .Text = "1"
+                If CDbl(.Text) > 99999 Then .Text = 99999
+                If CDbl(.Text) < 1 Then .Text = "1"
+                If CStr(Fix(CDbl(.Text))) <> .Text Then .Text = CStr(Fix(CDbl(.Text)))
             End If
 
             ' Replacing Text moves the caret to the start, so it goes back to the end for further
@@ -89,8 +90,9 @@ Public Class WrkspaceRenumberUC
 
             If .Text.Length = 0 Then
             Else
-                If CInt(.Text) > 99999 Then .Text = 99999
-                If CInt(.Text) < 1 Then .Text = "1"
+                If CDbl(.Text) > 99999 Then .Text = 99999
+                If CDbl(.Text) < 1 Then .Text = "1"
+                If CStr(Fix(CDbl(.Text))) <> .Text Then .Text = CStr(Fix(CDbl(.Text)))
             End If
 
             .SelectionStart = Len(.Text)
