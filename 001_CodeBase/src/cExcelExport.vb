@@ -167,16 +167,20 @@ Friend Class cExcelExport
 
             Catch ex As Exception
                 MsgBox(ex.Message)
+                Export = False
             End Try
 
-            ' Close with SaveChanges True saves edits to a workbook that was opened from disk.
-            If xlBook IsNot Nothing Then xlBook.Close(True)
-            ' Quit, followed by releasing the COM references, lets the Excel process exit.
-            xlApp.Quit()
+            Try
+                ' Close with SaveChanges True saves edits to a workbook that was opened from disk.
+                If xlBook IsNot Nothing Then xlBook.Close(True)
+            Finally
+                ' Quit, followed by releasing the COM references, lets the Excel process exit.
+                xlApp.Quit()
 
-            ReleaseObject(xlSheet)
-            ReleaseObject(xlBook)
-            ReleaseObject(xlApp)
+                ReleaseObject(xlSheet)
+                ReleaseObject(xlBook)
+                ReleaseObject(xlApp)
+            End Try
 
         End Try
 
