@@ -646,6 +646,7 @@ Partial Friend Class CPipe
             ' entry n - 1.
             LocalElevUp = JctObj(UpstreamJctIndex).PipeElevationFeet(mvarNumber)
             LocalElevDown = mvarLengthSegmentEndElevFeet(LengthSegNumber)
+            If mvarNumLengthSegments = 1 Then LocalElevDown = JctObj(DownstreamJctIndex).PipeElevationFeet(mvarNumber)
         ElseIf LengthSegNumber = mvarNumLengthSegments Then
             LocalElevUp = mvarLengthSegmentEndElevFeet(LengthSegNumber - 1)
             ' The last segment ends at the downstream junction's elevation for this pipe, not at a
@@ -764,7 +765,7 @@ Partial Friend Class CPipe
                     ' A later segment keeps Horizontal only if every segment before it was
                     ' Horizontal. The same rule holds for Vertical below.
                     PipeOrientation = pipeorientationEnum.pipeorientationHorizontal
-                ElseIf NearRealNumbers(System.Math.Abs(LocalElevUp - LocalElevDown), mvarLengthSegmentLengthFeet(1), 0.99999) And (PipeOrientation = pipeorientationEnum.pipeorientationVertical Or LengthSegNumber = 1) Then
+                ElseIf NearRealNumbers(System.Math.Abs(LocalElevUp - LocalElevDown), mvarLengthSegmentLengthFeet(LengthSegNumber), 0.99999) And (PipeOrientation = pipeorientationEnum.pipeorientationVertical Or LengthSegNumber = 1) Then
                     PipeOrientation = pipeorientationEnum.pipeorientationVertical
                 ElseIf PipeOrientation = pipeorientationEnum.pipeorientationAngled Or LengthSegNumber = 1 Then
                     ' Once the pipe is Angled it stays Angled whatever the later segments are,
