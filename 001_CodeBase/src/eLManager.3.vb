@@ -105,6 +105,7 @@ Partial Class eLManager
                             Me.Close()
 
                     End Select
+                    card.Dispose()
                 Catch ex As Exception
                     Common_Mod.ShowMessage(ex, sender)
                     Me.Close()
@@ -359,6 +360,7 @@ Partial Class eLManager
         Dim f As New eLLog
         f.DisplayText = Me.Logstring
         f.ShowDialog()
+        f.Dispose()
     End Sub
 
 #Region " Network functions "
