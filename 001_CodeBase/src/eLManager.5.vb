@@ -66,6 +66,8 @@ Partial Friend Class eLManager
         txtProxyUserName.Text = elProxyUsername
 
         frmProxy.ShowDialog()
+        frmProxy.Controls.Remove(pnlProxy)
+        frmProxy.Dispose()
     End Sub
 
     Private Sub btnProxyOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnProxyOK.Click
