@@ -98,12 +98,11 @@ Friend Class AFTCheckedListBox
         For i = 0 To Items.Count - 1
             If ToUpperAFT(name).Trim = ToUpperAFT(CType(Items(i), AFTListItem).Name).Trim Then
                 Me.SelectedItem = Items(i)
-                Exit For
-            Else
-                'set selected item to top of list b/c something MUST be selected
-                Me.SelectedItem = Items(0)
+                Exit Sub
             End If
         Next
+        'set selected item to top of list b/c something MUST be selected
+        If Items.Count > 0 Then Me.SelectedItem = Items(0)
 
     End Sub
 
@@ -112,12 +111,11 @@ Friend Class AFTCheckedListBox
         For i = 0 To Items.Count - 1
             If value = CType(Items(i), AFTListItem).Value Then
                 Me.SelectedItem = Items(i)
-                Exit For
-            Else
-                'set selected item to top of list b/c something MUST be selected
-                Me.SelectedItem = Items(0)
+                Exit Sub
             End If
         Next
+        'set selected item to top of list b/c something MUST be selected
+        If Items.Count > 0 Then Me.SelectedItem = Items(0)
 
     End Sub
 

@@ -175,12 +175,11 @@ Friend Class AFTListBox
         For i = 0 To Items.Count - 1
             If ToUpperAFT(name).Trim = ToUpperAFT(CType(Items(i), AFTListItem).Name).Trim Then
                 SelectedItem = Items(i)
-                Exit For
-            Else
-                'set selected item to top of list b/c something MUST be selected
-                SelectedItem = Items(0)
+                Exit Sub
             End If
         Next
+        'set selected item to top of list b/c something MUST be selected
+        If Items.Count > 0 Then SelectedItem = Items(0)
 
     End Sub
 
@@ -189,12 +188,11 @@ Friend Class AFTListBox
         For i = 0 To Items.Count - 1
             If value = CType(Items(i), AFTListItem).Value Then
                 SelectedItem = Items(i)
-                Exit For
-            Else
-                'set selected item to top of list b/c something MUST be selected
-                SelectedItem = Items(0)
+                Exit Sub
             End If
         Next
+        'set selected item to top of list b/c something MUST be selected
+        If Items.Count > 0 Then SelectedItem = Items(0)
 
     End Sub
     ''' <summary>
