@@ -48,7 +48,7 @@ Friend Class AFTPanel : Inherits System.Windows.Forms.Panel
     End Set
   End Property
 
-  <System.ComponentModel.DefaultValue(32), System.ComponentModel.Category("_AFT")> _
+  <System.ComponentModel.DefaultValue(16), System.ComponentModel.Category("_AFT")> _
   Friend Property TextAlign() As System.Drawing.ContentAlignment
     Get
       Return mTextAlign
@@ -73,6 +73,7 @@ Friend Class AFTPanel : Inherits System.Windows.Forms.Panel
       Dim t As System.Drawing.SizeF
 
       t = g.MeasureString(Text, Me.Font)
+      g.Dispose()
 
       Select Case value
 
@@ -486,6 +487,9 @@ Public Sub New()
       e.Graphics.RotateTransform(90.0F)
       e.Graphics.DrawString(Me.Text, Me.Font, foreBrush, 0, 0, StringFormat.GenericTypographic)
     End If
+    penTransp.Dispose()
+    brushTransp.Dispose()
+    foreBrush.Dispose()
   End Sub
 
   Friend Sub PaintPanelBack(ByVal e As System.Windows.Forms.PaintEventArgs, ByVal IsHovering As Boolean)
@@ -573,7 +577,10 @@ Public Sub New()
        
       End Select
       ' An empty caption draws nothing, while the background and borders are still painted.
-      If Me.Text.Length > 0 Then e.Graphics.DrawString(Me.Text, Me.Font, New SolidBrush(Me.ForeColor), bounds, textPrintFormat)
+      Using textBrush As New SolidBrush(Me.ForeColor)
+        If Me.Text.Length > 0 Then e.Graphics.DrawString(Me.Text, Me.Font, textBrush, bounds, textPrintFormat)
+      End Using
+      textPrintFormat.Dispose()
     Catch Ex As System.Exception
 
 
@@ -646,6 +653,8 @@ Public Sub New()
         e.Graphics.DrawLine(UpperRightPen, 0, panelHeightAdj + dBottom, panelWidthAdj + dRight, panelHeightAdj + dBottom)
         If mBorderColorDarkOnly = False Then e.Graphics.DrawLine(penBorderColUp, pLeft, panelHeightAdj - 1 - dBottom, panelWidthAdj + pRight - dRight, panelHeightAdj - 1 - dBottom)
       End If
+      penBorderColUp.Dispose()
+      UpperRightPen.Dispose()
 
     Catch Ex As Exception
 
