@@ -1,5 +1,6 @@
 Option Strict Off
 Option Explicit On
+Imports System.Runtime.InteropServices
 
 ''' <summary>
 ''' Module-level state means only one folder dialog can run at a time, because the callback reads
@@ -71,6 +72,7 @@ Module Browser
     Private Declare Function SHGetPathFromIDList Lib "Shell32.DLL" (ByVal idl As Long, ByVal Path As String) As Long
     Private Declare Function SHBrowseForFolder Lib "Shell32.DLL" (ByRef bi As BROWSEINFO) As Long
     Private Declare Function SendMessage Lib "user32" Alias "SendMessageA" (ByVal hWnd As Long, ByVal wMsg As Long, ByVal wParam As Long, ByVal lParam As Long) As Long
+    Private Declare Function SendMessageStr Lib "user32" Alias "SendMessageA" (ByVal hWnd As Long, ByVal wMsg As Long, ByVal wParam As Long, ByVal lParam As String) As Long
     Private Declare Function GlobalFree Lib "kernel32" (ByVal hMem As Long) As Long
 
     '-----------------------------------------------------------------------------
@@ -150,7 +152,8 @@ Module Browser
                 BrowseForFolder = conErrorExtendedError
             End If
             ' This frees the item the dialog returned, and on cancel the value passed is 0.
-            GlobalFree(pidl) 'Free the memory
+            Marshal.FreeCoTaskMem(New IntPtr(pidl)) 'Free the memory
+            Marshal.FreeCoTaskMem(New IntPtr(bi.pidlRoot))
         Else
             ' If the start folder cannot be resolved, no dialog is shown.
             BrowseForFolder = conErrorExtendedError
@@ -273,7 +276,7 @@ Module Browser
     Private Sub SetStatus(ByVal hWnd As Long, Optional ByVal strText As String = vbNullString)
         ' Calling this without text clears the status line, which only appears when BIF_STATUSTEXT
         ' is set.
-        Call SendMessage(hWnd, BFFM_SETSTATUSTEXT, 0, strText)
+        Call SendMessageStr(hWnd, BFFM_SETSTATUSTEXT, 0, strText)
     End Sub 'SetStatus
 
     '-----------------------------------------------------------------------------
@@ -301,7 +304,7 @@ Module Browser
         If IsNumeric(varSel) Then
             SendMessage(hWnd, BFFM_SETSELECTION, 0, CLng(varSel))
         Else
-            SendMessage(hWnd, BFFM_SETSELECTION, 1, CStr(varSel & ""))
+            SendMessageStr(hWnd, BFFM_SETSELECTION, 1, CStr(varSel & ""))
         End If
         SetSelection = 0
     End Function
