@@ -404,7 +404,7 @@ Public Class CFluid
 
     mvarCPNumFluidsInMixture = 0
     CPFluidIR = 0
-    CPMixtureNumber = 1
+    CPMixtureNumber = 0
 
   End Sub
 
