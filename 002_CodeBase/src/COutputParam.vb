@@ -209,7 +209,7 @@ Imports VB = Microsoft.VisualBasic
 
     Public Property UsesUnits() As Boolean
         Get
-            UsesUnits = mUsesUnits
+            UsesUnits = VB.Len(mUsesUnits) > 0 AndAlso CBool(mUsesUnits)
         End Get
         Set(ByVal Value As Boolean)
             mUsesUnits = Value
