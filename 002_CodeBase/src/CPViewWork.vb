@@ -1027,11 +1027,12 @@ Module CPViewWork
       ReturnMsg = "Error calculating properties for: " & vbCrLf
       ReturnMsg = ReturnMsg & vbCrLf & PropOutputParams(Property1Type).OutputCtrlName & " = " _
                    & CStr(OriginalValue) & " " & Property1Units
-      ' When not ranging, the error is only reported. CancelOp stays False, so the caller still
-      ' reads output.
+      ' When not ranging, the error is reported and CancelOp is set, so the caller reads no
+      ' output.
       If GetPropertyTypeForRange() < 0 Then
         ' Single point or 2 points
         MsgBox(ReturnMsg, MsgBoxStyle.Critical, AFTAppName)
+        CancelOp = True
       Else
         ' Ranging
         ReturnMsg = ReturnMsg & vbCrLf
@@ -1372,6 +1373,7 @@ Module CPViewWork
     ' Output the first set of answers
     CalculateOutput_SinglePoint(FluidType, Property1Type, Property1Value1, Property1Units, _
           Property2Type, Property2Value1, Property2Units, CancelOp)
+    If CancelOp Then Exit Sub
 
     ' *************************************************************
     ' Chempak Input
