@@ -336,9 +336,9 @@ L0:
         ' DN is the decade of DM shifted by three, with 0.4342946 = log10(e). Example: DM = 0.05
         ' gives 1.70, so DN = 1 and JFM = 2; DM = 12345 gives 7.09, so DN = 7 and JFM = 6.
         DN = Int(0.4342946 * Log(DM) + 3.0#)
-        ' A negative DN (DM below 0.001) or one above 7 (DM from 100000 up) is reset to 0. Those
+        ' A negative DN (DM below 0.001) or one above 8 (DM from 1000000 up) is reset to 0. Those
         ' values, and DM from 0.001 to 0.01, all end with JFM = 1.
-        If (DN < 0.0# Or DN > 7.0#) Then
+        If (DN < 0.0# Or DN > 8.0#) Then
             DN = 0.0#
         End If
 
