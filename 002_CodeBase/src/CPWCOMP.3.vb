@@ -42,7 +42,7 @@ Partial Module CPWCOMP
 
 Liquid3Root:
         ESTABLE()
-        If JZERO = JNP - 1 Then JZERO = JNP - 2
+        If JZERO > JNP - 3 Then JZERO = JNP - 3
 
         ESREAD("CP14.DTR")
         ESINTERP(V1L)
@@ -778,17 +778,17 @@ ErrTrap:
 
         ' The starting guess is linear between L2 and L3. Ten Newton steps follow with no
         ' convergence test.
-        x = (L - L2) / (L3 - L2)
+        Dim XR As Double = (L - L2) / (L3 - L2)
 
         For j = 1 To 10          ' do newton-raphson
-            F = X2 + X3 * x + X4 * x * x + DD * x * x * x
-            Dim DF As Object = X3 + 2 * X4 * x + 3.0F * DD * x * x
-            x = x - F / DF                           ' update value of x
+            F = X2 + X3 * XR + X4 * XR * XR + DD * XR * XR * XR
+            Dim DF As Object = X3 + 2 * X4 * XR + 3.0F * DD * XR * XR
+            XR = XR - F / DF                           ' update value of x
         Next j
 
         ' x counts from table point IG2, which sits at TLO + (IG2 - 1) * DTREF. Example: TLO =
         ' 200, DTREF = 10, IG2 = 4, x = 0.5 gives TSat = 235.
-        TSat = TLO + DTREF * (x + IG2 - 1)  ' update tsat
+        TSat = TLO + DTREF * (XR + IG2 - 1)  ' update tsat
         TR = TSat / TC  ' update reduced temp
 
         Exit Sub
