@@ -113,6 +113,7 @@ ErrorHandler:
 
         If ITRAP = 1 Then On Error GoTo ErrorHandler
         ':
+        ITR = 20
         For I = 1 To 22 '22
             ' The search takes the first entry not below TR, so TRSAT must be ascending.
             If TR <= TRSAT(I) Then
@@ -311,6 +312,7 @@ ErrorHandler:
 
         If ITRAP = 1 Then On Error GoTo ErrorHandler
         ':
+        ITR = 20
         For I = 1 To 22
             If TR <= TRSAT(I) Then
                 ITR = I - 1
