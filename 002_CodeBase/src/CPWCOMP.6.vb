@@ -3,9 +3,10 @@ Partial Module CPWCOMP
     Sub ESTABLE()
         'Find ITab>0, the index along tr for which TR<TTAB, i.e. for which ITab is the right-hand neighbor on tr
         'Find JTab>0, the index along pr for which PR<PTAB, i.e. for which JTab is the right-hand neighbor on pr
+        ITab = JNT - 1
         For I = 1 To JNT
-            ' Finds the first entry above TR. If TR is not below any entry, ITab keeps its
-            ' previous value; if TR is below TTAB(1), ITab becomes 0.
+            ' Finds the first entry above TR. If TR is not below any entry, ITab is set to the
+            ' last bracket, JNT - 1; if TR is below TTAB(1), ITab becomes 0.
             If TR < TTAB(I) Then
                 ITab = I - 1
                 Exit For
@@ -13,6 +14,7 @@ Partial Module CPWCOMP
         Next
 
 
+        JTAB = JNP - 1
         For j = 1 To JNP
             If PR < PTAB(j) Then
                 JTAB = j - 1
@@ -20,9 +22,9 @@ Partial Module CPWCOMP
             End If
         Next j
 
-        ' Only a zero lower index is lifted to 1, so ITab = 1 gives IZERO = 1.
+        ' A lower index below 1 is lifted to 1, so ITab = 1 gives IZERO = 1.
         IZERO = ITab - 1
-        If IZERO = 0 Then
+        If IZERO < 1 Then
             IZERO = 1
         End If
         JZERO = JTAB - 1
