@@ -236,7 +236,7 @@ Partial Module CPWCOMP
     Sub MixCalcHakim()
 
         DT = (THI - TLO) / 10.0!
-        For i As Integer = 1 To 10
+        For i As Integer = 1 To 11
             T = TLO + (i - 1) * DT
             TR = T / TC
             QP = 0.156 + 0.365 * OM - 1.754 * XF - 13.57 * XF * XF
@@ -251,7 +251,7 @@ Partial Module CPWCOMP
             MXSGF(i) = SG
             ' A negative value makes MixCalcBrock rewrite all 11 MXSGF entries; this loop then
             ' continues from the next point.
-            If (SG < 0.0!) Then MixCalcBrock()
+            If (SG < 0.0! Or Single.IsNaN(SG)) Then MixCalcBrock()
         Next i
 
     End Sub
@@ -522,8 +522,9 @@ Partial Module CPWCOMP
             Return
         End If
 
-        ' The dictionary is assigned before any file is read. If a read throws, later calls find
-        ' it non-null and return with only the files read so far.
+        ' The dictionary is assigned before any file is read. If a read throws, it is cleared
+        ' again so that a later call reads all files afresh.
+        Try
         ChempakFileData = New Dictionary(Of String, List(Of Object))
 
         ChempakFileData.Add("CP19.DTR", ReadDataFile("CP19.DTR", 2, GetType(Int16)))
@@ -549,6 +550,10 @@ Partial Module CPWCOMP
         ChempakFileData.Add("CP14.DTR", ReadDataFile("CP14.DTR", 4, GetType(Single)))
         ChempakFileData.Add("CP15.DTR", ReadDataFile("CP15.DTR", 4, GetType(Single)))
         ChempakFileData.Add("CP16.DTR", ReadDataFile("CP16.DTR", 4, GetType(Single)))
+        Catch
+            ChempakFileData = Nothing
+            Throw
+        End Try
 
     End Sub
 
