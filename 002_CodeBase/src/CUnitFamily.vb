@@ -168,9 +168,12 @@ ErrorTrap:
         ReDim Preserve mvarUnitType(mvarNumUnits)
 
         For j = 0 To 2
-            ' A default that pointed at the removed unit keeps its number, which now names the
-            ' unit shifted into that slot.
-            If mvarDefaultUnitIndex(j) > UnitIndex Then mvarDefaultUnitIndex(j) -= 1
+            ' A default that pointed at the removed unit is cleared to 0 (none set).
+            If mvarDefaultUnitIndex(j) = UnitIndex Then
+                mvarDefaultUnitIndex(j) = 0
+            ElseIf mvarDefaultUnitIndex(j) > UnitIndex Then
+                mvarDefaultUnitIndex(j) -= 1
+            End If
         Next
 
         Exit Sub
@@ -212,9 +215,9 @@ ErrorTrap:
 
         ' Default names are captured before compaction because the indexes will shift.
         If EXE_Mode Then On Error Resume Next
-        TempName(0) = mvarUnitType(mvarDefaultUnitIndex(0)).Name
-        TempName(1) = mvarUnitType(mvarDefaultUnitIndex(1)).Name
-        TempName(2) = mvarUnitType(mvarDefaultUnitIndex(2)).Name
+        If mvarDefaultUnitIndex(0) > 0 Then TempName(0) = mvarUnitType(mvarDefaultUnitIndex(0)).Name
+        If mvarDefaultUnitIndex(1) > 0 Then TempName(1) = mvarUnitType(mvarDefaultUnitIndex(1)).Name
+        If mvarDefaultUnitIndex(2) > 0 Then TempName(2) = mvarUnitType(mvarDefaultUnitIndex(2)).Name
 
         NumRemoved = 0
         For i = 1 To mvarNumUnits
@@ -244,8 +247,8 @@ ErrorTrap:
             If UnitFamilyIndex >= 0 Then
                 For i = 0 To 2
                     j = Units.GetUnitIndex(UnitFamilyIndex, TempName(i))
-                    ' A default whose unit was removed falls back to slot 1.
-                    If j <= 0 Then j = 1
+                    ' A default whose unit was removed is cleared to 0 (none set).
+                    If j <= 0 Then j = 0
                     mvarDefaultUnitIndex(i) = j
                 Next i
             End If
@@ -258,7 +261,7 @@ ErrorTrap:
                 ' for the current unit system.
                 j = Units.GetUnitIndex(UnitFamilyIndex, ParameterData.PreferredUnits(UnitFamilyIndex))
                 If j <= 0 Then
-                    ParameterData.PreferredUnits(UnitFamilyIndex) = mvarUnitType(mvarDefaultUnitIndex(ParameterData.UnitSystem)).Name
+                    ParameterData.PreferredUnits(UnitFamilyIndex) = DefaultUnits(ParameterData.UnitSystem)
                 End If
             End If
         End If
