@@ -74,7 +74,7 @@ Partial Friend Class CreateMixtureForm
 
             ' The export writes one line: the name, the basis, and the count, then name, IR and
             ' fraction (0–1) for each component. For example, "Mix,1,2,A,10,0.7,B,20,0.3".
-            PrintString = TXT_NewMixtureName.Text & "," & CStr(GetOption(FORM_SystemProperties.FRM_MixFractionBasis, -1)) & "," & TempMixFluid.CPNumFluidsInMixture
+            PrintString = RemoveFluidComma(TXT_NewMixtureName.Text, "", True) & "," & CStr(GetOption(FORM_SystemProperties.FRM_MixFractionBasis, -1)) & "," & TempMixFluid.CPNumFluidsInMixture
             With TempMixFluid
                 For i = 0 To .CPNumFluidsInMixture - 1
                     ' Names go through RemoveFluidComma here and AddFluidComma on import. The two

@@ -564,11 +564,11 @@ Friend Class CreateMixtureForm
         ' The whole mixture goes on one comma-separated line: name, Mass or Mole, count, then
         ' name, FluidIR and 0-1 fraction for each component. BTN_ImportMixture_Click reads fields
         ' in exactly this order.
-        Line = TXT_NewMixtureName.Text & "," & MixBasisStr & "," & TempMixFluid.CPNumFluidsInMixture
+        Line = RemoveFluidComma(TXT_NewMixtureName.Text, Chr(21)) & "," & MixBasisStr & "," & TempMixFluid.CPNumFluidsInMixture
         With TempMixFluid
             For I = 0 To .CPNumFluidsInMixture - 1
                 ' Commas inside fluid names are swapped for Chr(21) so they do not split fields.
-                ' The import reverses this for the mixture name with AddFluidComma.
+                ' The import reverses this with AddFluidComma.
                 Line = Line & "," & _
                         RemoveFluidComma(.CPMixture(I).FluidName, Chr(21)) & "," & _
                         .CPMixture(I).FluidIR & "," & _
@@ -591,6 +591,7 @@ Friend Class CreateMixtureForm
 
         Call ClearGrid()
         BTN_OK.Enabled = False
+        BTN_ExportMixture.Enabled = False
         Call TempMixFluid.ClearAllMixtures()
 
     End Sub
@@ -638,6 +639,10 @@ Friend Class CreateMixtureForm
 
         Dim FileID As Integer : FileID = FreeFile()
         FileOpen(FileID, OpenFileDialog.FileName, OpenMode.Input)
+        If EOF(FileID) Then
+            FileClose(FileID)
+            Exit Sub
+        End If
 
         Dim Line As String : Line = LineInput(FileID)
         Dim SepType As sepTypeEnum : SepType = sepTypeEnum.sepTypeComma
@@ -677,6 +682,7 @@ Friend Class CreateMixtureForm
 
             FluidString = ""
             Call GetStringData(Line, Position, 0, FluidString, [Error])
+            FluidString = AddFluidComma(FluidString)
             ItemIR = 0
             Call GetIntegerData(Line, Position, 0, ItemIR, [Error])
 
@@ -751,13 +757,15 @@ Friend Class CreateMixtureForm
 
             ' Rows must stay contiguous because UpdateTotalFraction and the add scan both stop at
             ' the first empty name. Each row below the cleared one moves up one place. For
-            ' example, with 3 components and row 2 removed, row 2 takes row 3 and row 3 takes the
-            ' empty row 4.
+            ' example, with 3 components and row 2 removed, row 2 takes row 3 and row 3 is
+            ' cleared.
             If I <= TempMixFluid.CPNumFluidsInMixture Then
-                For J = I To TempMixFluid.CPNumFluidsInMixture
+                For J = I To TempMixFluid.CPNumFluidsInMixture - 1
                     .Item(1, J).Value = .Item(1, J + 1).Value
                     .Item(2, J).Value = .Item(2, J + 1).Value
                 Next J
+                .Item(1, TempMixFluid.CPNumFluidsInMixture).Value = Nothing
+                .Item(2, TempMixFluid.CPNumFluidsInMixture).Value = Nothing
             End If
         End With
 
@@ -788,13 +796,17 @@ Friend Class CreateMixtureForm
 
         Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
 
-        Call RemoveFluid()
-
         Dim NodeName As String, NodeProp As String, NewNode As System.Windows.Forms.TreeNode
         Dim ItemNumber As Integer, ItemName As String, SubItem As System.Windows.Forms.TreeNode
 
         Select Case mvarFormUsageType
             Case Is = formusageEnum.formusagePure
+                If LVW_AvailableFluids.SelectedItems.Count = 0 Then
+                    Cursor.Current = System.Windows.Forms.Cursors.Default
+                    Beep()
+                    Exit Sub
+                End If
+                Call RemoveFluid()
                 ItemNumber = 0
                 Do
                     ' Err is reset on each pass so that only an error from this pass's Add repeats
@@ -824,6 +836,8 @@ Friend Class CreateMixtureForm
                         MsgBox(ListItem, vbInformation, AFTAppName)
                         Exit Sub
                     End If
+
+                    Call RemoveFluid()
 
                     If OPT_MixtureBasis_Mass.Checked Then
                         MixtureBasis = CCPMixture.CPMixtureBasisEnum.CPMixtureBasisMass
@@ -906,7 +920,7 @@ Friend Class CreateMixtureForm
                 RowOnFocus = .CurrentCell.RowIndex
                 ColOnFocus = .CurrentCell.ColumnIndex
 
-                For I = 1 To .Rows.Count - 1
+                For I = 1 To .Rows.Count - 2
                     .CurrentCell = .Item(1, I)
                     If .CurrentCell.Value Is Nothing Then Exit For
                     J = J + 1
@@ -944,9 +958,9 @@ Friend Class CreateMixtureForm
         Dim NewTotal As Single, NewFraction As Single
 
         With GRD_Composition
-            ' The current cell must hold a value and be outside the number column and the header
-            ' row.
-            If .CurrentCell.Value Is Nothing OrElse .CurrentCell.ColumnIndex = 0 OrElse .CurrentCell.RowIndex = 0 Then
+            ' The current cell must hold a value and be outside the number column, the header
+            ' row and the Total row.
+            If .CurrentCell.Value Is Nothing OrElse .CurrentCell.ColumnIndex = 0 OrElse .CurrentCell.RowIndex = 0 OrElse .CurrentCell.RowIndex >= .Rows.Count - 1 Then
                 Beep()
                 Exit Sub
             End If
