@@ -214,6 +214,7 @@ Friend Class DataGridViewPrintDoc
         Dim HeaderText As String = "Input Data"
         e.Graphics.DrawString(HeaderText, PageHeaderFont, Brushes.Black, CurrentPoint)
         CurrentPoint.Y += e.Graphics.MeasureString(HeaderText, PageHeaderFont).Height
+        PageHeaderFont.Dispose()
 
         'print the applicable data to be printed before the table
         HeaderText = "Calculation performed on " & CurrentDate.ToLongDateString & " at " & CurrentDate.ToLongTimeString & "."
@@ -356,6 +357,7 @@ Friend Class DataGridViewPrintDoc
         e.Graphics.DrawString(HeaderText, PageHeaderFont, Brushes.Black, CurrentPoint)
 
         CurrentPoint.Y += e.Graphics.MeasureString(HeaderText, PageHeaderFont).Height
+        PageHeaderFont.Dispose()
 
         Dim PrintHeight As Single = e.Graphics.MeasureString("string", PageFont).Height
         CurrentPoint.Y += PrintHeight / 4
@@ -596,7 +598,9 @@ Friend Class DataGridViewPrintDoc
         Dim R As Rectangle = New Rectangle(Location.X, Location.Y, Cell.Size.Width + CellWidthPadding, Cell.Size.Height)
 
         'create its background color
-        e.Graphics.FillRectangle(New SolidBrush(B), R)
+        Using BackBrush As New SolidBrush(B)
+            e.Graphics.FillRectangle(BackBrush, R)
+        End Using
 
         'draw the rectanglular board for the cell
         e.Graphics.DrawRectangle(Pens.Black, R)
@@ -625,7 +629,10 @@ Friend Class DataGridViewPrintDoc
                 Loc.X += CellTextPadding
             End If
 
-            e.Graphics.DrawString(s, F, New SolidBrush(C), Loc, Format)
+            Using TextBrush As New SolidBrush(C)
+                e.Graphics.DrawString(s, F, TextBrush, Loc, Format)
+            End Using
+            Format.Dispose()
 
         End If
 
