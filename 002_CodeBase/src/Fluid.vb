@@ -116,6 +116,7 @@ Module Fluid
 
 errHandler:
         If fileNumber > 0 Then FileClose(fileNumber)
+        If Len(oldpath) > 0 Then ChDir(oldpath)
         CPVersion = tmp
         Exit Function
     End Function
