@@ -344,6 +344,7 @@ Friend Class GraphCustomizationForm
         Dim g As System.Drawing.Graphics = Me.CreateGraphics
         ' The width fits the longest label plus two wide characters of margin.
         comboBox.DropDownWidth = CInt(g.MeasureString("Star (10-pointed)" & "WW", comboBox.Font).Width)
+        g.Dispose()
     End Sub
 
     'Enables or disables autoscaling for the x axis
@@ -365,6 +366,12 @@ Friend Class GraphCustomizationForm
             XAxis.Minimum = ParseMinimum(XAxis, TXT_XAxis_Minimum)
             XAxis.Maximum = ParseMaximum(XAxis, TXT_XAxis_Maximum)
             XAxis.Interval = ParseXAxisMajor()
+        End If
+
+        If UsingStackedGraph Then
+            XAxis2.Minimum = XAxis.Minimum
+            XAxis2.Maximum = XAxis.Maximum
+            XAxis2.Interval = XAxis.Interval
         End If
     End Sub
 
@@ -605,7 +612,11 @@ Friend Class GraphCustomizationForm
         CMB_PrimaryYAxis_MarkerStyle.AFTListSetSelectedItem(DefaultPrimarySeries.MarkerStyle)
         TB_PrimaryYAxis_MarkerSize.Value = DefaultPrimarySeries.MarkerSize
         LBL_PrimaryYAxis_MarkerSize.Text = TB_PrimaryYAxis_MarkerSize.Value.ToString
-        CHK_PrimaryYAxis_AutoScale.Checked = True
+        If SameDependentProperties Then
+            CHK_YAxis_AutoScale.Checked = True
+        Else
+            CHK_PrimaryYAxis_AutoScale.Checked = True
+        End If
         EnableTextBoxes(ChartPropertyEnum.PrimaryYAxis, False)
 
         'Reset the secondary y axis values
@@ -639,7 +650,7 @@ Friend Class GraphCustomizationForm
                 LBL_SecondaryYAxis_MarkerSize.Text = TB_SecondaryYAxis_MarkerSize.Value.ToString
             End If
 
-            CHK_SecondaryYAxis_AutoScale.Checked = True
+            If Not SameDependentProperties Then CHK_SecondaryYAxis_AutoScale.Checked = True
             EnableTextBoxes(ChartPropertyEnum.SecondaryYAxis, False)
         End If
 
@@ -808,7 +819,7 @@ Friend Class GraphCustomizationForm
             ConvertYAxisMinimum(ChartPropertyEnum.SecondaryYAxis)
             ConvertYAxisInterval(ChartPropertyEnum.SecondaryYAxis)
             CalculateAxisNumberFormat(SecondaryYAxis)
-        Else
+        ElseIf UsingSecondaryAxis Then
             UpdateYAxisInterval(ChartPropertyEnum.SecondaryYAxis)
         End If
     End Sub
@@ -827,7 +838,7 @@ Friend Class GraphCustomizationForm
             ConvertYAxisMaximum(ChartPropertyEnum.SecondaryYAxis)
             ConvertYAxisInterval(ChartPropertyEnum.SecondaryYAxis)
             CalculateAxisNumberFormat(SecondaryYAxis)
-        Else
+        ElseIf UsingSecondaryAxis Then
             UpdateYAxisInterval(ChartPropertyEnum.SecondaryYAxis)
         End If
     End Sub
@@ -845,7 +856,7 @@ Friend Class GraphCustomizationForm
         If SameDependentProperties Then
             ConvertYAxisInterval(ChartPropertyEnum.SecondaryYAxis)
             CalculateAxisNumberFormat(SecondaryYAxis)
-        Else
+        ElseIf UsingSecondaryAxis Then
             UpdateYAxisInterval(ChartPropertyEnum.SecondaryYAxis)
         End If
     End Sub
@@ -942,20 +953,20 @@ Friend Class GraphCustomizationForm
         If Loading Then Exit Sub
         Select Case LabelType
             Case ChartPropertyEnum.Title
-                Title.Font = New Font(Title.Font.Name, CSng(TB_Title_FontSize.Value))
+                Title.Font = New Font(Title.Font.Name, CSng(TB_Title_FontSize.Value), Title.Font.Style)
                 LBL_Title_FontSize.Text = TB_Title_FontSize.Value.ToString
             Case ChartPropertyEnum.XAxis
                 If UsingStackedGraph Then
-                    XAxis2.TitleFont = New Font(XAxis2.TitleFont.Name, CSng(TB_XAxis_Title_FontSize.Value))
+                    XAxis2.TitleFont = New Font(XAxis2.TitleFont.Name, CSng(TB_XAxis_Title_FontSize.Value), XAxis2.TitleFont.Style)
                 Else
-                    XAxis.TitleFont = New Font(XAxis.TitleFont.Name, CSng(TB_XAxis_Title_FontSize.Value))
+                    XAxis.TitleFont = New Font(XAxis.TitleFont.Name, CSng(TB_XAxis_Title_FontSize.Value), XAxis.TitleFont.Style)
                 End If
                 LBL_XAxis_Title_FontSize.Text = TB_XAxis_Title_FontSize.Value.ToString
             Case ChartPropertyEnum.PrimaryYAxis
-                PrimaryYAxis.TitleFont = New Font(PrimaryYAxis.TitleFont.Name, CSng(TB_PrimaryYAxis_Title_FontSize.Value))
+                PrimaryYAxis.TitleFont = New Font(PrimaryYAxis.TitleFont.Name, CSng(TB_PrimaryYAxis_Title_FontSize.Value), PrimaryYAxis.TitleFont.Style)
                 LBL_PrimaryYAxis_Title_FontSize.Text = TB_PrimaryYAxis_Title_FontSize.Value.ToString
             Case ChartPropertyEnum.SecondaryYAxis
-                SecondaryYAxis.TitleFont = New Font(SecondaryYAxis.TitleFont.Name, CSng(TB_SecondaryYAxis_Title_FontSize.Value))
+                SecondaryYAxis.TitleFont = New Font(SecondaryYAxis.TitleFont.Name, CSng(TB_SecondaryYAxis_Title_FontSize.Value), SecondaryYAxis.TitleFont.Style)
                 LBL_SecondaryYAxis_Title_FontSize.Text = TB_SecondaryYAxis_Title_FontSize.Value.ToString
         End Select
     End Sub

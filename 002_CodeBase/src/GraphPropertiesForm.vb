@@ -449,7 +449,7 @@ Partial Friend Class GraphPropertiesForm
         Me.GraphCreated = True
         EnableButtons(True)
         FormatForm = New GraphCustomizationForm(Me.GRA_Curve, SecondaryPlotted, UseStackedGraph, _
-                        SameDependents, SameFactor)
+                        SameDependents AndAlso SecondaryPlotted, SameFactor)
 
     End Sub
 
