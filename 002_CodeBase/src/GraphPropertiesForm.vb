@@ -164,7 +164,7 @@ Partial Friend Class GraphPropertiesForm
             If Me.CHK_UseSecondaryAxis.Checked = True Then
                 If Me.GRA_Curve.Series.Count > 1 Then
                     SecondaryMarkers = Me.GRA_Curve.Series("Secondary")
-                    If Me.UseStackedGraph = True Then
+                    If Me.GRA_Curve.ChartAreas.IndexOf("Secondary") >= 0 Then
                         SecondaryYAxis = Me.GRA_Curve.ChartAreas("Secondary").AxisY
                     Else
                         SecondaryYAxis = Me.GRA_Curve.ChartAreas("Primary").AxisY2
@@ -251,10 +251,12 @@ Partial Friend Class GraphPropertiesForm
         Response = SaveFileDlg.ShowDialog
 
         If Response = DialogResult.Cancel Then
+            SaveFileDlg.Dispose()
             Exit Sub
         ElseIf Response <> DialogResult.OK Then
             Msg = "An error occurred while saving to file."
             MsgBox(Msg, MsgBoxStyle.Exclamation, AFTAppName)
+            SaveFileDlg.Dispose()
             Exit Sub
         End If
 
@@ -263,6 +265,7 @@ Partial Friend Class GraphPropertiesForm
         ' ToLower makes the match case-insensitive, e.g. "Graph.PNG" matches ".png".
         Extension = Path.GetExtension(SaveFileDlg.FileName).ToLower
 
+        Err.Clear()
         Select Case Extension
             Case ".bmp", ".dib"
                 Me.GRA_Curve.SaveImage(SaveFileDlg.FileName, Imaging.ImageFormat.Bmp)
@@ -285,6 +288,12 @@ Partial Friend Class GraphPropertiesForm
         End Select
 
         Cursor.Current = Cursors.Default
+
+        If Err.Number <> 0 Then
+            Msg = "An error occurred while saving to file."
+            MsgBox(Msg, MsgBoxStyle.Exclamation, AFTAppName)
+        End If
+        SaveFileDlg.Dispose()
     End Sub
 
     Private Sub BTN_Close_Click() Handles BTN_Close.Click
@@ -497,15 +506,13 @@ Partial Friend Class GraphPropertiesForm
         ' The independent property is ALWAYS converted to the independent property units from the range units
         ' The independent property is in property2, not GlobalMod.PreferredUnit or PropertyUnits, which might be changed to
         ' properties 3 and 4 while an algorithm is running
-        XAxis.Minimum = CDbl(CInt(ConvertValue(MainForm.Property2Value1, _
+        XAxis.Minimum = ConvertValue(MainForm.Property2Value1, _
                             PropOutputParams(CInt(MainForm.Property2Type)).UnitType, _
-                            MainForm.Property2Units, IndependentProperty.Units)))
-        ' CInt rounds each converted range end to the nearest whole number, with ties to even,
-        ' e.g. 99.6 becomes 100. The primary X axis ends are therefore whole numbers. CInt throws
-        ' OverflowException outside the Integer range.
-        XAxis.Maximum = CDbl(CInt(ConvertValue(MainForm.Property2Value2, _
+                            MainForm.Property2Units, IndependentProperty.Units)
+        ' Each converted range end is used as is, so fractional ranges keep their exact ends.
+        XAxis.Maximum = ConvertValue(MainForm.Property2Value2, _
                             PropOutputParams(CInt(MainForm.Property2Type)).UnitType, _
-                            MainForm.Property2Units, IndependentProperty.Units)))
+                            MainForm.Property2Units, IndependentProperty.Units)
         ' Must follow the Minimum and Maximum assignments, because the interval is a fifth of
         ' their span, e.g. 0 to 100 gives 20.
         SetAxisInterval(XAxis)
@@ -605,8 +612,8 @@ Partial Friend Class GraphPropertiesForm
         ' A flat series would give an axis with no height, so each end moves by a quarter of the
         ' value. E.g. 8 becomes 6 to 10, and an all-zero series becomes -0.25 to 0.25.
         If Minimum = Maximum Then
-            Minimum = Minimum - (Minimum / 4)
-            Maximum = Maximum + (Maximum / 4)
+            Minimum = Minimum - Math.Abs(Minimum / 4)
+            Maximum = Maximum + Math.Abs(Maximum / 4)
             If Minimum = 0 AndAlso Maximum = 0 Then
                 Minimum = Minimum - 1 / 4
                 Maximum = Maximum + 1 / 4
@@ -686,8 +693,7 @@ Partial Friend Class GraphPropertiesForm
             YAxis = SecondaryArea.AxisY
 
             ' In stacked mode these copies replace the range and interval set just above. Both
-            ' areas therefore always share the primary X range, including its whole-number
-            ' rounding.
+            ' areas therefore always share the primary X range.
             With Me.GRA_Curve.ChartAreas("Primary")
                 XAxis.Minimum = .AxisX.Minimum
                 XAxis.Maximum = .AxisX.Maximum
@@ -835,8 +841,12 @@ Partial Friend Class GraphPropertiesForm
             ' Y-axis settings
             '----------------
             If Minimum = Maximum Then
-                Minimum = Minimum - (Minimum / 4)
-                Maximum = Maximum + (Maximum / 4)
+                Minimum = Minimum - Math.Abs(Minimum / 4)
+                Maximum = Maximum + Math.Abs(Maximum / 4)
+                If Minimum = 0 AndAlso Maximum = 0 Then
+                    Minimum = Minimum - 1 / 4
+                    Maximum = Maximum + 1 / 4
+                End If
             End If
 
             YAxis.Minimum = Minimum
@@ -1634,11 +1644,11 @@ Partial Friend Class GraphPropertiesForm
                         Case Is < 5
                             MaxVal = 4 * MaxDigits
                         Case Is < 6
-                            MaxVal = 6 * MaxDigits
+                            MaxVal = 5 * MaxDigits
                         Case Is < 8
-                            MaxVal = 8 * MaxDigits
+                            MaxVal = 6 * MaxDigits
                         Case Else
-                            MaxVal = 10 * MaxDigits
+                            MaxVal = 8 * MaxDigits
                     End Select
 
                     'Set gridtick increment on axes
@@ -1847,6 +1857,10 @@ Partial Friend Class GraphPropertiesForm
             PY2 = New Point(PX.X, PY1.Y)
             G.DrawLine(Pn, PX, PY2)
         End If
+
+        G.Dispose()
+        Pn.Dispose()
+        Pn2.Dispose()
 
     End Sub
 
