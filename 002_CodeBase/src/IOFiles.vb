@@ -67,8 +67,8 @@ Module IOFiles
     ''' <summary>
     ''' Builds one comma-separated project-file line: type index, name, units, a range code, then
     ''' the values. Example: property 2 of type 5 named Temperature, in K, as two points 300 and
-    ''' 400, gives "5,Temperature,K,1,300,400". Values come from Double.ToString, so they follow the
-    ''' current culture's number format.
+    ''' 400, gives "5,Temperature,K,1,300,400". Values are written with a "." decimal point
+    ''' whatever the culture, as ParseAndLoadInProp reads them.
     ''' </summary>
     Friend Function GetInputProps(ByVal inputIndex As Integer) As String
 
@@ -106,13 +106,13 @@ Module IOFiles
                 aText &= "," & propUnits.ToString
                 i = MainForm.InputMode
                 If i = inputmodeEnum.inputmode2ndRange Then
-                    aText = aText & "," & (0).ToString & "," & propValue1.ToString
-                    aText = aText & "," & propValue2.ToString & "," & propIncrement.ToString
+                    aText = aText & "," & (0).ToString & "," & CDecimalWrite(propValue1.ToString)
+                    aText = aText & "," & CDecimalWrite(propValue2.ToString) & "," & CDecimalWrite(propIncrement.ToString)
                 ElseIf i = inputmodeEnum.inputmodeTwoPoints Then
-                    aText = aText & "," & (1).ToString & "," & propValue1.ToString
-                    aText = aText & "," & propValue2.ToString
+                    aText = aText & "," & (1).ToString & "," & CDecimalWrite(propValue1.ToString)
+                    aText = aText & "," & CDecimalWrite(propValue2.ToString)
                 Else
-                    aText = aText & "," & (0).ToString & "," & propValue1.ToString
+                    aText = aText & "," & (0).ToString & "," & CDecimalWrite(propValue1.ToString)
                 End If
             Case 2
                 index2 = MainForm.Property2Type
@@ -126,13 +126,13 @@ Module IOFiles
                 aText = aText & "," & units2
                 inputProp = MainForm.InputMode
                 If inputProp = inputmodeEnum.inputmode2ndRange Then
-                    aText = aText & "," & (2).ToString & "," & value1.ToString
-                    aText = aText & "," & value2.ToString & "," & inc2.ToString
+                    aText = aText & "," & (2).ToString & "," & CDecimalWrite(value1.ToString)
+                    aText = aText & "," & CDecimalWrite(value2.ToString) & "," & CDecimalWrite(inc2.ToString)
                 ElseIf inputProp = inputmodeEnum.inputmodeTwoPoints Then
-                    aText = aText & "," & (1).ToString & "," & value1.ToString
-                    aText = aText & "," & value2.ToString
+                    aText = aText & "," & (1).ToString & "," & CDecimalWrite(value1.ToString)
+                    aText = aText & "," & CDecimalWrite(value2.ToString)
                 Else
-                    aText = aText & "," & (0).ToString & "," & value1.ToString
+                    aText = aText & "," & (0).ToString & "," & CDecimalWrite(value1.ToString)
                 End If
         End Select
         formRef = Nothing
@@ -217,10 +217,10 @@ Module IOFiles
                 ElseIf typeRange = 1 Then
                     .TXT_Property1Value1.Text = CStr(scratch)
                     .TXT_Property1Value2.Text = CStr(scratch2)
-                    .TXT_Property1Inc.Text = CStr(scratch3)
                 ElseIf typeRange = 2 Then
                     .TXT_Property1Value1.Text = CStr(scratch)
                     .TXT_Property1Value2.Text = CStr(scratch2)
+                    .TXT_Property1Inc.Text = CStr(scratch3)
                 End If
             ElseIf propNum = 2 Then
                 .CMB_Property2.AFTListSetSelectedItem(propVal)
@@ -1334,7 +1334,7 @@ CouldntReadINI:
         If rowByteNum > 0 Then
             'split the units line into it's individual parts
             ErrLocation = "Preferred Units"
-            GetStringArray(inputLine, 0, 31, ParameterData.PreferredUnits, UnitSysErr, ErrLocation)
+            GetStringArray(inputLine, 0, 38, ParameterData.PreferredUnits, UnitSysErr, ErrLocation)
             ' test if we have the correct unit data
             If UnitSysErr > 0 Then GoTo GetUnitPrefError
             ' All 38 entries, 0 to 37, are checked. A unit outside its family is replaced by the
@@ -2254,8 +2254,8 @@ UpdateControlAFTError:
             ErrorFlag = True
             Exit Sub
         End If
-        FileVersion = Val(tempString.Substring(InStrRev(tempString, "Version") + 1, AppVer.Length))
-        fileVer = Val(AppVersion(4))
+        FileVersion = Val(tempString.Substring(InStrRev(tempString, "VERSION") + 7, AppVer.Length))
+        fileVer = Val(AppVer)
         ' Older files are refused. Newer ones open only if the user answers Yes.
         If FileVersion < fileVer Then
             Cursor.Current = Cursors.Default
@@ -2302,6 +2302,8 @@ UpdateControlAFTError:
         ' recent-file list is not updated.
         If action.Length > 0 Then
             DispErrMsg(action)
+            FileClose(filHand)
+            ErrorFlag = True
         Else
 
             action = "Reading Output Preferences"
@@ -2594,10 +2596,11 @@ WriteRecentFluidsError:
 
         Exit Sub
 
-' A failure part way leaves NumRecentFluids at the file's count, with only the fluids read so far.
+' A failure part way sets NumRecentFluids to the number of fluids read so far.
 ReadRecentFluidsError:
 
-        Call Update_LastFileOnMenus()
+        NumRecentFluids = i
+        Call UpdateRecentFluidsMenu()
 
         FileClose(filHand)
 
