@@ -91,7 +91,9 @@ Friend Class InfoForm
         Dim ExtraHeightQuestion As Single = GetQuestionBoxHeight()
 
         z = ExtraHeightQuestion
-        y = Me.CreateGraphics.MeasureString("A", Me.Font).Height
+        Using g As Graphics = Me.CreateGraphics()
+            y = g.MeasureString("A", Me.Font).Height
+        End Using
         z = z + y
 
         ' The test uses the bare line height, but the label grows to z, one line more. For 3 lines
@@ -183,7 +185,9 @@ Friend Class InfoForm
         System.Windows.Forms.Cursor.Current = Cursors.Default
         ' Show is modeless, so this returns before any button is pressed. The answer is left in
         ' DialogResult by the button handlers.
+        Dim SavedHelpTopic As Long = HelpTopic
         Me.Show()
+        HelpTopic = SavedHelpTopic
         System.Windows.Forms.Cursor.Current = SavedCursor
 
     End Sub
@@ -266,7 +270,9 @@ Friend Class InfoForm
         BTN_No.Left = CType(z - BTN_No.Width / 2, Integer)
         BTN_Cancel.Left = CType(z + BTN_No.Width / 2 + x, Integer)
 
+        Dim SavedHelpTopic As Long = HelpTopic
         Me.Show()
+        HelpTopic = SavedHelpTopic
 
     End Sub
 
@@ -277,7 +283,9 @@ Friend Class InfoForm
         Dim NumLinesQuestion As Integer = NumLinesInLabel(Me, Me.LBL_Question)
 
         ' Lines times the height of one "A" in the form font, e.g. 3 × 13 = 39.
-        y = NumLinesQuestion * Me.CreateGraphics.MeasureString("A", Me.Font).Height
+        Using g As Graphics = Me.CreateGraphics()
+            y = NumLinesQuestion * g.MeasureString("A", Me.Font).Height
+        End Using
 
 
         Return y
@@ -377,8 +385,8 @@ Friend Class InfoForm
 
         SendMessage(LST_Info.Handle, &H194, &H708, 0&)
 
-        ' Load resets HelpTopic and SizeInfo to 0, so values set before Load runs do not survive
-        ' it.
+        ' Load resets HelpTopic and SizeInfo to 0. ShowOKCancel and ShowYesNoCancel put back the
+        ' HelpTopic set before their Show runs Load.
         HelpTopic = 0
 
         mvarSizeInfo = 0
@@ -442,6 +450,7 @@ Friend Class InfoForm
 
             Cursor.Current = Cursors.WaitCursor
 
+            Err.Clear()
             NewFileNum = FreeFile()
             ' Output mode replaces any existing file of that name.
             FileOpen(NewFileNum, SaveFileDialog1.FileName, OpenMode.Output)
@@ -460,6 +469,11 @@ Friend Class InfoForm
             FileClose(NewFileNum)
 
             Cursor.Current = Cursors.Default
+
+            If Err.Number <> 0 Then
+                ErrMsg = "An error occurred while saving the log."
+                MsgBox(ErrMsg, MsgBoxStyle.Critical, AFTAppName)
+            End If
 
         ElseIf Response = System.Windows.Forms.DialogResult.Cancel Then
             'do nothing
