@@ -40,7 +40,7 @@ Module OutputMod
             headerString = PropOutputParams(Index).VRText
             ' The line break is added only when units follow. Otherwise a space is appended,
             ' and the Trim below removes it again.
-            If UseUnits AndAlso WrapHeader Then
+            If UseUnits AndAlso WrapHeader AndAlso Units <> EMPTY_VALUE Then
                 headerString &= vbCrLf
             Else
                 headerString &= " "
