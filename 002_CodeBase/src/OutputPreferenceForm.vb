@@ -315,7 +315,7 @@ Friend Class OutputPreferenceForm
                         If .UsesUnits Then .TempUnits = .Units
                     End If
                 End If
-                LST_UnusedParameters.AFTListAdd(.OutputCtrlName, .ID)
+                If index <> 9 AndAlso index <> 10 AndAlso Not .Description.Contains("Skip For Chempak") Then LST_UnusedParameters.AFTListAdd(.OutputCtrlName, .ID)
             End With
         Next
 
@@ -416,7 +416,7 @@ Friend Class OutputPreferenceForm
         If MsgBox(errstring, MsgBoxStyle.Question Or MsgBoxStyle.YesNo Or MsgBoxStyle.DefaultButton2, AFTAppName) = MsgBoxResult.No Then Exit Sub
         For index = 0 To LST_ShowParameters.Items.Count - 1
             j = LST_ShowParameters.AFTListGetValueByIndex(index)
-            PropOutputParams(j).TempDisplayOrder = -1
+            PropOutputParams(j).TempDisplayOrder = 0
         Next index
 
         LST_ShowParameters.BindStart()
@@ -452,6 +452,7 @@ Friend Class OutputPreferenceForm
 
         For index = 0 To itemsToRemove.Count - 1
             id = itemsToRemove(index).Value
+            PropOutputParams(id).TempDisplayOrder = 0
         Next
 
         For index = itemsToRemove.Count - 1 To 0 Step -1
@@ -515,7 +516,7 @@ Friend Class OutputPreferenceForm
         queryForm = New ApplyUnitsForm
         With queryForm.LST_Units
             .BindStart()
-            For index = 1 To 37
+            For index = 1 To 38
                 unitsnum = unitsVal(index)
                 ' Only families with FamilyStatus 1 are offered. Each label shows that family's
                 ' preferred units in parentheses.
@@ -682,6 +683,7 @@ Friend Class OutputPreferenceForm
         OutputTempData = OutputData
         Call Transfer_OutputData(False)
 
+        Err.Clear()
         saver = FreeFile()
         FileOpen(saver, saveChanges.FileName, OpenMode.Output)
         ' The file layout is a title line, a blank line, then the "[Output Preferences]" section.
@@ -692,6 +694,10 @@ Friend Class OutputPreferenceForm
         Call SaveOutputPrefs(saver)
 
         FileClose(saver)
+        If Err.Number <> 0 Then
+            errstring = "An error occurred while saving your preferences."
+            Call MsgBox(errstring, MsgBoxStyle.Critical, AFTAppName)
+        End If
 
         OutputData = OutputTempData
         BTN_OK.Focus()
