@@ -211,7 +211,10 @@ Friend Class PrintPreviewForm
 
     Private Sub TXT_Page_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TXT_Page.TextChanged
 
-        If Loading = True Then Exit Sub
+        If Loading = True Then
+            TXT_Page.BackColor = TextBoxNormalColor
+            Exit Sub
+        End If
 
         Dim pn As Integer
         ' Empty, non-numeric or out-of-range text only tints the box; the shown page stays as it
