@@ -307,6 +307,8 @@ Private Sub BTN_LoadPrefs_Click(ByVal sender As Object, _
 
     Windows.Forms.Cursor.Current = Cursors.Default
 
+    If errMsg <> "" Then MsgBox(errMsg, MsgBoxStyle.Exclamation, AFTAppName)
+
     Me.LST_UnitFamily.SelectedItems.Clear()
 
     Me.BTN_OK.Focus()
