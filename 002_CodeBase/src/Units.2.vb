@@ -357,7 +357,7 @@ Partial Module Units
                 Convert_From_Feet = 304.7999902464003
 
             Case "microinches"
-                Convert_From_Feet = 12.00000048000002
+                Convert_From_Feet = 12.00000048000002 * 1000000.0
 
             Case Else
                 Dim Msg = "An incorrect set of units was passed to the length"
