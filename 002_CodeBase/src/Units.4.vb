@@ -112,11 +112,11 @@ Partial Module Units
 
             Case "ft2/hr" : Convert_To_Centistoke = 25.806398!
 
-            Case "in2/sec" : Convert_To_Centistoke = 13378037.0!
+            Case "in2/sec" : Convert_To_Centistoke = 645.16!
 
-            Case "in2/min" : Convert_To_Centistoke = 222967.28!
+            Case "in2/min" : Convert_To_Centistoke = 10.752667!
 
-            Case "in2/hr" : Convert_To_Centistoke = 3716.1213!
+            Case "in2/hr" : Convert_To_Centistoke = 0.17921111!
 
 
             Case Else
@@ -170,11 +170,11 @@ Partial Module Units
 
             Case "ft2/hr" : Convert_From_Centistoke = 0.03875008!
 
-            Case "in2/sec" : Convert_From_Centistoke = 7.474938E-08!
+            Case "in2/sec" : Convert_From_Centistoke = 0.0015500031!
 
-            Case "in2/min" : Convert_From_Centistoke = 4.484963E-06!
+            Case "in2/min" : Convert_From_Centistoke = 0.093000186!
 
-            Case "in2/hr" : Convert_From_Centistoke = 0.00026909777!
+            Case "in2/hr" : Convert_From_Centistoke = 5.5800111!
 
             Case Else
 
@@ -419,7 +419,7 @@ Partial Module Units
             Case "meters" : Convert_To_Feet = 3.28084
             Case "miles" : Convert_To_Feet = MI_TO_FT
             Case "mm" : Convert_To_Feet = MM_TO_FT
-            Case "microinches" : Convert_To_Feet = 0.08333333
+            Case "microinches" : Convert_To_Feet = 8.333333E-08
 
             Case Else
 
