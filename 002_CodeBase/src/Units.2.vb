@@ -556,10 +556,10 @@ Partial Module Units
                 Convert_From_hr_R_p_Btu = 60 * 60
 
             Case "K/kW"
-                Convert_From_hr_R_p_Btu = 0.00014636598765432098
+                Convert_From_hr_R_p_Btu = 1895.6342406266342
 
             Case "K/W"
-                Convert_From_hr_R_p_Btu = 1.46365987654321E-07
+                Convert_From_hr_R_p_Btu = 1.8956342406266344
 
             Case Else
                 Dim Msg = "An incorrect set of units was passed to the thermal resistance"

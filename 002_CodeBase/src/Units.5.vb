@@ -203,9 +203,9 @@ Partial Module Units
                 ' hr-R/Btu.
                 Convert_To_hr_R_p_Btu = 0.0002777777777777778
             Case "K/kW"
-                Convert_To_hr_R_p_Btu = 6832.188379459743
+                Convert_To_hr_R_p_Btu = 0.00052752792631
             Case "K/W"
-                Convert_To_hr_R_p_Btu = 6832188.379459742
+                Convert_To_hr_R_p_Btu = 0.52752792631
             Case Else
                 Dim Message
                 Message = "An incorrect set of units was passed to the thermal resistance"
