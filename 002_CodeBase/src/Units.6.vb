@@ -554,7 +554,7 @@ Partial Module Units
     ' the units with the user's defined base length units to create comprehensible units.
     ' If the base length units and base linear length units are not directly convertable,
     ' then returned units are of the form "(Base Length units)2"
-    Friend Sub GetBaseArea(ByVal DiaUnits As String, ByVal BaseArea As Double, ByVal BaseAreaUnits As String)
+    Friend Sub GetBaseArea(ByVal DiaUnits As String, ByRef BaseArea As Double, ByRef BaseAreaUnits As String)
         '*****************************************************************************
         '
         '   User wants to use a different length basis for input/output of areas:
