@@ -553,8 +553,8 @@ Partial Module Units
             ' centistokes and 1 cm2/sec.
             .AddUnitType("centistokes", 0, 1, "Centitokes", 0)
             .AddUnitType("stokes", 0, 1, "Stokes", 0)
-            .SetDefaultUnitType("centistoke", -1)
-            .SetDefaultUnitType("centistoke", 2)
+            .SetDefaultUnitType("centistokes", -1)
+            .SetDefaultUnitType("centistokes", 2)
         End With
         ' Monetary
         With UnitFamily(20)
