@@ -23,7 +23,7 @@ Partial Module Units
         Select Case Units
         Case "dyn/cm": Convert_From_Dynes_p_cm = 1!           'Basis for conversion
         Case "N/m": Convert_From_Dynes_p_cm = 1 / 1000!       'Conversion factor
-        Case "N/cm": Convert_From_Dynes_p_cm = 1 / 10!        'Conversion factor
+        Case "N/cm": Convert_From_Dynes_p_cm = 1 / 100000!    'Conversion factor
         Case "lbf/ft": Convert_From_Dynes_p_cm = 1 / 14593.903! 'Conversion factor
         ' One lbf/in is 12 lbf/ft, so this divisor is 12 times the one above: 14593.903 x 12 is
         ' about 175126.84.
@@ -39,8 +39,6 @@ Partial Module Units
 
             Beep()
             MsgBox(Message, MsgBoxStyle.Exclamation, AFTAppName)
-
-            MsgBox(Message, MsgBoxStyle.OkOnly Or MsgBoxStyle.Exclamation, AFTAppName)
 
             'We have to do something, so we assume that the
             'units are dyn/cm.
@@ -73,7 +71,7 @@ Partial Module Units
         Select Case Units
         Case "dyn/cm": Convert_To_Dynes_p_cm = 1!          'Basis for conversion
         Case "N/m": Convert_To_Dynes_p_cm = 1000!          'Conversion factor
-        Case "N/cm": Convert_To_Dynes_p_cm = 10!           'Conversion factor
+        Case "N/cm": Convert_To_Dynes_p_cm = 100000!       'Conversion factor
         Case "lbf/ft": Convert_To_Dynes_p_cm = 14593.903!  'Conversion factor
         Case "lbf/in": Convert_To_Dynes_p_cm = 175126.84!  'Conversion factor
         ' Returning 1 leaves the value unconverted, so later results are right only if the data
@@ -87,8 +85,6 @@ Partial Module Units
 
             Beep()
             MsgBox(Message, MsgBoxStyle.Exclamation, AFTAppName)
-
-            MsgBox(Message, MsgBoxStyle.OkCancel Or MsgBoxStyle.Question Or MsgBoxStyle.Critical, AFTAppName)
 
             'We have to do something
             'so we assume dyn/cm
