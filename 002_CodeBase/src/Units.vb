@@ -311,7 +311,7 @@ Partial Module Units
 
 #Region " Kinematic Viscosity and Diffusivity "
 
-	Private Const STOKE_TO_CSTOKE As Double = 1.0# / 100.0#     'Stoke to centiStoke
+	Private Const STOKE_TO_CSTOKE As Double = 1.0# * 100.0#     'Stoke to centiStoke
 	''' <summary>
 	''' 1 m2/s is 1e6 centistokes.
 	''' </summary>
@@ -324,7 +324,7 @@ Partial Module Units
 	Private Const FT2PS_TO_CSTOKE As Double = 92903.03405420571
 	Private Const FT2PM_TO_CSTOKE As Double = FT2PS_TO_CSTOKE / MIN_TO_SEC
 	Private Const FT2PHR_TO_CSTOKE As Double = FT2PS_TO_CSTOKE / HR_TO_SEC
-	Private Const IN2PS_TO_CSTOKE As Double = FT2PS_TO_CSTOKE / IN_TO_FT ^ 2
+	Private Const IN2PS_TO_CSTOKE As Double = FT2PS_TO_CSTOKE * IN_TO_FT ^ 2
 	Private Const IN2PM_TO_CSTOKE As Double = IN2PS_TO_CSTOKE / MIN_TO_SEC
 	Private Const IN2PHR_TO_CSTOKE As Double = IN2PS_TO_CSTOKE / HR_TO_SEC
 
@@ -387,7 +387,7 @@ Partial Module Units
 
 	' Newtons per Meter to base units.
 	Friend Const NPM_TO_DYNPCM As Double = 1000.0# 'dynes_p_cm_per_N_p_m
-	Private Const NPCM_TO_DYNPCM As Double = 10.0#
+	Private Const NPCM_TO_DYNPCM As Double = 100000.0#
 
 	' lbf / ft to dynes/cm
 	Private Const LBFPFT_TO_DYNPCM As Double = 14593.903354144
