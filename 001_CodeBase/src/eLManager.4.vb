@@ -707,6 +707,7 @@ Partial Friend Class eLManager
 
     Private Sub Button5_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCopyDeActivationCert.Click
         'copy deactivation cert to clipboard
+        If String.IsNullOrEmpty(txtRemoteDeActivationCertificate.Text) Then Exit Sub
         My.Computer.Clipboard.SetText(txtRemoteDeActivationCertificate.Text)
 
     End Sub

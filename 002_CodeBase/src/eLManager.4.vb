@@ -75,6 +75,7 @@ Partial Friend Class eLManager
     End Sub
 
     Private Sub Button5_Click_1(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCopyDeActivationCert.Click
+        If String.IsNullOrEmpty(txtRemoteDeActivationCertificate.Text) Then Exit Sub
         My.Computer.Clipboard.SetText(txtRemoteDeActivationCertificate.Text)
     End Sub
 
@@ -218,8 +219,9 @@ Partial Friend Class eLManager
     End Sub
 
     Private Sub btnEULA_Click(sender As Object, e As EventArgs) Handles btnEULA.Click
-        Dim frmPrivacy As New elPrivacy
-        frmPrivacy.ShowDialog()
+        Using frmPrivacy As New elPrivacy
+            frmPrivacy.ShowDialog()
+        End Using
     End Sub
 
     Friend Enum FormUsageEnum As Integer
