@@ -598,6 +598,19 @@ Public Class WorkspaceScenarioTests
         Assert.Equal("72", FORMMDI.Renumberer.TXT_NextNumber.Text)
     End Sub
 
+    ' Edit, Renumber, Wizard with junctions only and 12345678901 pasted as the next number: the box
+    ' holds the highest number, 99999, and a click on J3 makes it J99999.
+    <Fact>
+    Public Sub RenumberWizardTakesAPastedHugeNumberAsTheHighest()
+        BuildFourJunctionModel(100)
+        ClickCommand(FORMMenus.tb_Edit_RenumberWizard)
+        FORMMDI.Renumberer.OPT_ObjectRenumber_JctOnly.Checked = True
+        FORMMDI.Renumberer.TXT_NextNumber.Text = "12345678901"
+        Assert.Equal("99999", FORMMDI.Renumberer.TXT_NextNumber.Text)
+        RenumberClick(3)
+        Assert.Equal(99999, JctObj(3).Number)
+    End Sub
+
     ' Edit, Groups, Create Group with everything selected makes a group holding the four junctions
     ' and three pipes; Group Manager opens the group manager.
     <Fact>
