@@ -289,6 +289,21 @@ Public Class AnalysisSetupTests
         Assert.Equal("Total of All Model Costs = 1681  lbm", FORMOutput.LST_GeneralOutput.Items.Cast(Of Object).Last().ToString())
     End Sub
 
+    ' Pipe Weight picked on the sizing panel's objective page, the page left and opened again,
+    ' then the monetary objective picked: its cost settings can be edited.
+    <Fact>
+    Public Sub MonetaryObjectiveAfterAnEngineeringOneLetsTheCostSettingsBeEdited()
+        ' Automatic sizing is a licensed module: the test starts behind its check.
+        FORMMDI.APS_ANS_SizingMode = aps_ans_sizingmodeEnum.aps_ans_sizingmodeNetwork
+        Dim PageShown = Function() CType(FORMSizingPanel.SplitContainerControl1.Panel1.Controls(0), SizingObjectiveUC)
+        FORMMDI.SetActiveForm(FORMSizingPanel)
+        PageShown().OPT_Obj_PipeWeight.Checked = True
+        FORMSizingPanel.BTN_ButtonPanelRight.PerformClick()
+        FORMSizingPanel.BTN_ButtonPanelLeft.PerformClick()
+        PageShown().OPT_Obj_Monetary.Checked = True
+        Assert.True(PageShown().FRM_CostSettings.Enabled)
+    End Sub
+
     ' Air at 68 deg. F from J1 through pipe 1 (800 ft), a branch J2 and pipe 2 (384 ft) into J3,
     ' both pipes 0.05 ft across. Goal seek with the pressures of J1 and J3 as variables: pipe 1
     ' carries 5E-4 lbm/sec and pipe 2's inlet static pressure is 14.9 psia. The laminar isothermal
