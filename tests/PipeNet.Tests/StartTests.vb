@@ -236,4 +236,27 @@ Public Class StartTests
         End Try
     End Sub
 
+    ' Escape pressed on the start-up window closes it for the workspace, as its close box does:
+    ' no model is built.
+    <Fact>
+    Public Sub StartUpWindowEscapeGoesToTheWorkspace()
+        Dialogs.Watch()
+        StartBehindLicenceCheck()
+        Try
+            FORMMDI.Show()
+            Dim Answered As DialogResult
+            Dialogs.Answer(Of StartupControl)(Sub(f)
+                                                  GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {New KeyEventArgs(Keys.Escape)})
+                                                  Answered = f.DialogResult
+                                                  If Answered = DialogResult.None Then f.Close()
+                                              End Sub)
+            Dim StartUp As New StartupControl
+            StartUp.ShowDialog(FORMMDI)
+            Assert.Equal(DialogResult.Cancel, Answered)
+            Assert.Equal(StartupControl.FormExitOptions.startupWorkspace, StartUp.FormExitType)
+        Finally
+            CloseMainWindow()
+        End Try
+    End Sub
+
 End Class
