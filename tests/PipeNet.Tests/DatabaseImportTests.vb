@@ -449,6 +449,30 @@ Public Class DatabaseImportTests
         Assert.Equal(JctIndexFromTag(2), PipeObj(1).DownstreamJctIndex)
     End Sub
 
+    ' EPANET file whose check-valve pipe 1 is followed by pipe 2 with no status field, only the
+    ' comment marker: pipe 2 is open, so it still joins junctions 2 and 3 (a check-valve pipe gets
+    ' a valve in its path).
+    <Fact>
+    Public Sub EpanetImportTakesAPipeWithoutStatusAsOpen()
+        Dim Inp As String = TempFile("CheckValve.inp")
+        IO.File.WriteAllLines(Inp, {
+            "[JUNCTIONS]", " 2  10  0  ;", " 3  10  5  ;", "",
+            "[RESERVOIRS]", " 1  100  ;", "",
+            "[PIPES]", " 1  1  2  1000  12  100  0  CV  ;", " 2  2  3  1000  12  100  0  ;", "",
+            "[OPTIONS]", " Units  GPM", " Headloss  H-W", "",
+            "[COORDINATES]", " 1  0  0", " 2  100  0", " 3  200  0", "",
+            "[END]"})
+        Dim frm As New TransferEPA_Form
+        frm.Initialize("Import")
+        frm.Show()
+        frm.TXT_Path.Text = Inp
+        frm.Btn_Import.Enabled = True
+        frm.Btn_Import.PerformClick()
+        Assert.Empty(Dialogs.Messages)
+        Assert.Equal(JctIndexFromTag(2), PipeObj(PipeIndexFromTag(2)).UpstreamJctIndex)
+        Assert.Equal(JctIndexFromTag(3), PipeObj(PipeIndexFromTag(2)).DownstreamJctIndex)
+    End Sub
+
     ' Database, Pipe Material, Import File: a comma file whose first row has a zero diameter (Yes to
     ' go on reading) and whose second row is "Import Steel,2 inch,STD,2.067"; the material is stored
     ' with that size and type and with its friction data set, "Standard".
