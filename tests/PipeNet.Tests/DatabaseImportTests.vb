@@ -473,6 +473,35 @@ Public Class DatabaseImportTests
         Assert.Equal(JctIndexFromTag(3), PipeObj(PipeIndexFromTag(2)).DownstreamJctIndex)
     End Sub
 
+    ' A check valve between pipes of absolute roughness 0.12 inches exported to EPANET: the check
+    ' valve's pipe (status CV) is written with the roughness in millifeet, 10, as the other pipes are.
+    <Fact>
+    Public Sub EpanetExportWritesACheckValvesRoughnessInMillifeet()
+        BuildTwoPressureModel()
+        Dim Api As New AFTAPI.AFTAPIService
+        Assert.Equal("", Api.AFTAPIAddJctByCoords(JunctionTypeEnum.CHECK_VALVE, 3, 250, 300))
+        Assert.Equal("", Api.AFTAPIAddPipe(2, 1, 3))
+        Assert.Equal("", Api.AFTAPIAddPipe(3, 3, 2))
+        AutoConnectAll(False)
+        JctObj(JctIndexFromTag(3)).ElevationUnits = "feet"
+        For P As Integer = 1 To MaxPipeIndex
+            With PipeObj(P)
+                If P > 1 Then .LengthUnits = "feet" : .AddLengthSegment(100) : .IDUnits = "feet" : .ID = 0.05
+                .RoughnessType = frictionModels.frictionAbsolute : .RoughnessUnits = "inches" : .Roughness = 0.12
+            End With
+        Next
+        Dim Inp As String = TempFile("Export.inp")
+        Dim frm As New TransferEPA_Form
+        frm.Initialize("Export")
+        frm.Show()
+        frm.TXT_Path.Text = Inp
+        frm.BTN_Export.Enabled = True
+        frm.BTN_Export.PerformClick()
+        Assert.Equal({"The export was successful."}, Dialogs.Messages)
+        Dim CheckValve As String() = IO.File.ReadAllLines(Inp).Single(Function(L) L.EndsWith(vbTab & "CV")).Split(ControlChars.Tab)
+        Assert.Equal("10", CheckValve(5))
+    End Sub
+
     ' Database, Pipe Material, Import File: a comma file whose first row has a zero diameter (Yes to
     ' go on reading) and whose second row is "Import Steel,2 inch,STD,2.067"; the material is stored
     ' with that size and type and with its friction data set, "Standard".
