@@ -502,6 +502,26 @@ Public Class DatabaseImportTests
         Assert.Equal("10", CheckValve(5))
     End Sub
 
+    ' An EPANET file in GPM with the D-W head loss model gives roughness in millifeet: 0.15 is
+    ' imported as 0.00015 feet.
+    <Fact>
+    Public Sub EpanetImportReadsDarcyWeisbachRoughnessInMillifeet()
+        Dim Inp As String = TempFile("DW.inp")
+        IO.File.WriteAllLines(Inp, {
+            "[JUNCTIONS]", " 2  10  5  ;", "", "[RESERVOIRS]", " 1  100  ;", "",
+            "[PIPES]", " 1  1  2  1000  12  0.15  0  Open  ;", "",
+            "[OPTIONS]", " Units  GPM", " Headloss  D-W", "",
+            "[COORDINATES]", " 1  0  0", " 2  100  0", "", "[END]"})
+        Dim frm As New TransferEPA_Form
+        frm.Initialize("Import")
+        frm.Show()
+        frm.TXT_Path.Text = Inp
+        frm.Btn_Import.Enabled = True
+        frm.Btn_Import.PerformClick()
+        Assert.Equal("feet", PipeObj(1).RoughnessUnits)
+        Assert.InRange(PipeObj(1).Roughness, 0.000149, 0.000151)
+    End Sub
+
     ' Database, Pipe Material, Import File: a comma file whose first row has a zero diameter (Yes to
     ' go on reading) and whose second row is "Import Steel,2 inch,STD,2.067"; the material is stored
     ' with that size and type and with its friction data set, "Standard".
