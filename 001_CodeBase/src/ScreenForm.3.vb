@@ -476,11 +476,13 @@ Partial Friend Class ScreenForm
                     If .TempObjIndex = 0 And .NumDataPoints = 0 Then TempRawDataObj = Nothing
                 End With
 
+                ConstantDialogForm.Dispose()
                 Exit Sub
             Else
                 ' On OK, the data is moved into the form before the controls are rearranged
                 ' and the graph is redrawn, so both use the new values.
                 .XferJctDataFromForm(Me)
+                .Dispose()
 
                 JUNCTION.LossControlArrangement(Me, 1)
 

@@ -332,12 +332,14 @@ Partial Friend Class SprayForm
                 ' On cancel, a raw data set that has no TempObjIndex and no points is dropped.
                 If .TempObjIndex = 0 And .NumDataPoints = 0 Then TempRawDataObj = Nothing
             End With
+            CFCForm.Dispose()
             Exit Sub
         End If
 
         ' Data comes back from the curve fit form only on OK. The controls and graph are then
         ' refreshed and the graph tab is shown.
         CFCForm.XferJctDataFromForm(Me) 'Transfer data from form to junction object
+        CFCForm.Dispose()
         LossControlArrangement(Me, 1)
         DisplaySpecWinCurveData(Me, FormJctObj, 0) 'Update spec win grid and loss constant graph
         TAB_Curve.SelectedTab = TAB_Curve_Graph

@@ -333,11 +333,13 @@ Partial Friend Class VenturiForm
             With TempRawDataObj
                 If .TempObjIndex = 0 And .NumDataPoints = 0 Then TempRawDataObj = Nothing
             End With
+            frm.Dispose()
             Exit Sub
         End If
         ' Order matters: the data is transferred first, then the controls are arranged for the new
         ' curve, then the graph is redrawn and shown.
         frm.XferJctDataFromForm(Me)
+        frm.Dispose()
         LossControlArrangement(Me, 1)
         DisplaySpecWinCurveData(Me, FormJctObj, 0)
 
