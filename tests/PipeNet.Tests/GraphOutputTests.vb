@@ -1297,6 +1297,28 @@ Public Class GraphOutputTests
         Next
     End Sub
 
+    ' The two-pressure model, Visual Report Control, Color Map with 5 conditions and no parameter
+    ' picked yet (its smallest result is 0), Generate Color Map: 5 rows, no error (the logarithm of
+    ' the 0 overflowed).
+    <Fact>
+    Public Sub VisualReportColorMapIsGeneratedWhenTheSmallestResultIsZero()
+        BuildTwoPressureModel()
+        Dim Rows As Integer
+        Dialogs.Answer(Of VisualOptionsForm)(Sub(f)
+                                                 Try
+                                                     f.TAB_Output.SelectedTab = f.TAB_ColorMap
+                                                     f.ComboBoxNumberofConditions.Text = "5"
+                                                     f.ButtonGenerateColorMap.PerformClick()
+                                                     Rows = f.GRD_ColorMap.Rows - 1
+                                                 Finally
+                                                     f.BTN_Cancel.PerformClick()
+                                                 End Try
+                                             End Sub)
+        FORMMDI.MNU_ViewVisualReport()
+        Assert.Empty(Dialogs.Messages)
+        Assert.Equal(5, Rows)
+    End Sub
+
     ' BuildModelDataLine with a check valve of Cv 25, FD 0.9, FL 0.8 and valve diameter 2 inches
     ' (set in its window) as J2, its Special Condition, FD, FL and Valve Diameter ticked: each
     ' value under its own header, and Show On Workspace, ticked after them, Shown.
