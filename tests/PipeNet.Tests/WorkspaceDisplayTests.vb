@@ -109,6 +109,24 @@ Public Class WorkspaceDisplayTests
         Assert.Equal(Drawing.Color.White.ToArgb(), Drawn(Line).ToArgb())
     End Sub
 
+    ' The two-pressure model and an annotation box dragged from (200, 200) to (300, 260), Edit,
+    ' Select All, Arrange, Rotate Objects Right: the box keeps its 100 x 60 size (it shrank to
+    ' nothing).
+    <Fact>
+    Public Sub RotatingObjectsKeepsTheAnnotationsSize()
+        BuildTwoPressureModel()
+        FORMMDI.MNU_EditCreateAnnotation()
+        Dialogs.Answer(Of AnnotationForm)(Sub(f)
+                                                f.txtLabel.Text = "Note"
+                                                f.BTN_OK.PerformClick()
+                                            End Sub)
+        Mouse(1, New Drawing.PointF(200, 200), New Drawing.PointF(300, 260), New Drawing.PointF(300, 260))
+        FORMMDI.MNU_EditSelectAll()
+        FORMMDI.MNU_ArrangeRotateObjectsRight()
+        Assert.Empty(Dialogs.Messages)
+        Assert.Equal(New Drawing.SizeF(100, 60), AnnotationMgr(1).GoAnnotation.Bounds.Size)
+    End Sub
+
     ' The annotation window answered with Act once its Shown handler has run, as a user answers it
     ' (the handler lets messages through, then sets the preview's line); Mono marks a form shown
     ' in this field.
