@@ -405,6 +405,30 @@ Public Class WorkspaceDisplayTests
         End Using
     End Sub
 
+    ' View, Display: J1 selected in the junction list, shifted right three times to the last
+    ' column (not shown), OK: J1 is no longer shown (it stayed shown, 5), and the window opened
+    ' again counts 1 junction shown.
+    <Fact>
+    Public Sub DisplayWindowHidesAJunction()
+        BuildTwoPressureModel()
+        Dialogs.Answer(Of WorkspaceDisplayForm)(Sub(f)
+                                                    f.LST_ShowJcts.SetSelected(f.LST_ShowJcts.AFTListGetIndex(JctIndexFromTag(1)), True)
+                                                    For i As Integer = 1 To 3
+                                                        f.BTN_JShiftRight.PerformClick()
+                                                    Next
+                                                    f.BTN_OK.PerformClick()
+                                                End Sub)
+        FORMMDI.MNU_ViewDisplay()
+        Assert.Equal(0, JctObj(JctIndexFromTag(1)).ShowOnWorkspace)
+        Dim Shown As String = Nothing
+        Dialogs.Answer(Of WorkspaceDisplayForm)(Sub(f)
+                                                    Shown = f.LBL_ShownNum_Junction.Text
+                                                    f.BTN_Cancel.PerformClick()
+                                                End Sub)
+        FORMMDI.MNU_ViewDisplay()
+        Assert.Equal("1", Shown)
+    End Sub
+
     ' The two-pressure model with a second pipe P2 from J1, 2000 ft long, to J3 at 14.7 psia, run
     ' (hand flows as in LayerOptionsColourAndResultAreDrawn, 4.409E-4 lbm/sec in P1 and half that in
     ' P2: 0.02645 and 0.01323 lbm/min), the base layer's pipes (0, 160, 0), then on the layers tab
