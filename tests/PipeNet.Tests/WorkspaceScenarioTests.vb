@@ -634,6 +634,19 @@ Public Class WorkspaceScenarioTests
         Assert.True(Opened)
     End Sub
 
+    ' Arrange, Lock with everything selected locks J1, J2 and P1; Lock again unlocks all three (P1
+    ' stayed locked).
+    <Fact>
+    Public Sub LockAgainUnlocksTheSelectedPipes()
+        BuildTwoPressureModel()
+        FORMMDI.MNU_EditSelectAll()
+        ClickCommand(FORMMenus.tb_Arrange_lock)
+        Assert.True(PipeObj(1).Locked)
+        ClickCommand(FORMMenus.tb_Arrange_lock)
+        Assert.False(JctObj(1).Locked)
+        Assert.False(PipeObj(1).Locked)
+    End Sub
+
     ' Edit, Special Conditions on the valve J3, picked by a click on the workspace, closes it (1);
     ' the command again opens it (0).
     <Fact>
