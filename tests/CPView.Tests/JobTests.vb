@@ -563,4 +563,14 @@ Public Class JobTests
         Assert.Contains(CpvFile, IO.File.ReadAllText(INI_FileName))
     End Sub
 
+    ' A quality of 150 % at the first point is refused, so no results are shown, though the second
+    ' point (50 %) alone would calculate.
+    <Fact>
+    Public Sub TwoPointsStopWhenTheFirstPointIsRefused()
+        PickFluid("water")
+        Assert.False(Calculate(inputmodeEnum.inputmodeTwoPoints, propertyEnum.propertyQuality, Nothing, {"150", "50"},
+                               propertyEnum.propertyTemperature, "deg. C", {"100", "100"}))
+        Assert.Contains("Quality must be greater than or equal to zero", Dialogs.Messages.Last())
+    End Sub
+
 End Class
