@@ -117,6 +117,41 @@ Public Class JobTests
         Assert.Equal({"methane (40%)", "nitrogen (60%)"}, Root.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text).ToArray())
     End Sub
 
+    ' A comma in the mixture's name is written as Chr(21), so the file imports with the name whole.
+    <Fact>
+    Public Sub MixtureNameWithACommaSurvivesExportAndImport()
+        Dim CptFile As String = TempFile("Dry gas.cpt")
+        Dim Imported As String = ""
+        Dialogs.AnswerMessage(DialogResult.OK)
+        Dialogs.Answer(Of CreateMixtureForm)(
+            Sub(frm)
+                FillFluidList(frm)
+                For Each Part As String() In {New String() {"methane", "40"}, New String() {"nitrogen", "60"}}
+                    frm.LVW_AvailableFluids.SelectedItems.Clear()
+                    frm.LVW_AvailableFluids.Items.Cast(Of ListViewItem).First(Function(i) i.Text = Part(0)).Selected = True
+                    frm.TXT_Fraction.Text = Part(1)
+                    frm.BTN_AddToMixture.PerformClick()
+                Next
+                frm.TXT_NewMixtureName.Text = "Gas, dry"
+                Dialogs.AnswerFile(CptFile)
+                frm.BTN_ExportMixture.PerformClick()
+                frm.BTN_Cancel.PerformClick()
+            End Sub)
+        MainForm.BTN_CreateMixture.PerformClick()
+
+        Dialogs.AnswerMessage(DialogResult.OK)
+        Dialogs.Answer(Of CreateMixtureForm)(
+            Sub(frm)
+                FillFluidList(frm)
+                Dialogs.AnswerFile(CptFile)
+                frm.BTN_ImportMixture.PerformClick()
+                Imported = frm.TXT_NewMixtureName.Text
+                frm.BTN_Cancel.PerformClick()
+            End Sub)
+        MainForm.BTN_CreateMixture.PerformClick()
+        Assert.Equal("Gas, dry", Imported)
+    End Sub
+
     <Fact>
     Public Sub AliasSetAndResetThenRemoveFluid()
         PickFluid("water")
