@@ -587,6 +587,37 @@ Public Class JobTests
         Next
     End Sub
 
+    ' The first graph has one y axis; with its autoscale off, a typed minimum moves the axis.
+    <Fact>
+    Public Sub GraphFormatTakesATypedYMinimum()
+        Dim Wanted, Shown As Double, Failed As Exception = Nothing
+        PickFluid("water")
+        Assert.True(Calculate(inputmodeEnum.inputmode2ndRange, propertyEnum.propertySaturatedLiquid, Nothing, {},
+                              propertyEnum.propertyTemperature, "deg. C", {"100", "150", "25"}))
+        Dialogs.Answer(Of GraphPropertiesForm)(
+            Sub(frm)
+                Dialogs.Answer(Of GraphCustomizationForm)(
+                    Sub(c)
+                        Try
+                            ' The y-axis autoscale box the dialog shows.
+                            If c.CHK_YAxis_AutoScale.Visible Then c.CHK_YAxis_AutoScale.Checked = False Else c.CHK_PrimaryYAxis_AutoScale.Checked = False
+                            Wanted = Math.Floor(frm.GRA_Curve.ChartAreas("Primary").AxisY.Minimum) - 10
+                            c.TXT_PrimaryYAxis_Minimum.Text = CStr(Wanted)
+                        Catch ex As Exception
+                            Failed = ex
+                        End Try
+                        c.BTN_Close.PerformClick()
+                    End Sub)
+                frm.BTN_Format.PerformClick()
+                Shown = frm.GRA_Curve.ChartAreas("Primary").AxisY.Minimum
+                frm.BTN_Close.PerformClick()
+            End Sub)
+        MainForm.MNU_Tools_Graph.PerformClick()
+
+        Assert.Null(Failed)
+        Assert.Equal(Wanted, Shown)
+    End Sub
+
     <Fact>
     Public Sub ExitWritesLastFilesToIni()
         Dim CpvFile As String = TempFile("Saved.cpv")
