@@ -587,6 +587,34 @@ Public Class JobTests
         Next
     End Sub
 
+    ' A graph with a second y axis on the same plot, then stacked: the second axis gets its own area.
+    <Fact>
+    Public Sub GraphTurnsStackedAfterASecondAxis()
+        Dim Areas As Integer, Failed As Exception = Nothing
+        PickFluid("water")
+        Assert.True(Calculate(inputmodeEnum.inputmode2ndRange, propertyEnum.propertySaturatedLiquid, Nothing, {},
+                              propertyEnum.propertyTemperature, "deg. C", {"100", "150", "25"}))
+        Dialogs.Answer(Of GraphPropertiesForm)(
+            Sub(frm)
+                Try
+                    frm.BTN_Parameters.PerformClick()
+                    frm.CHK_UseSecondaryAxis.Checked = True
+                    frm.BTN_Parameters_Apply.PerformClick()
+                    frm.BTN_Parameters.PerformClick()
+                    frm.CHK_UseStackedGraph.Checked = True
+                    frm.BTN_Parameters_Apply.PerformClick()
+                    Areas = frm.GRA_Curve.ChartAreas.Count
+                Catch ex As Exception
+                    Failed = ex
+                End Try
+                frm.BTN_Close.PerformClick()
+            End Sub)
+        MainForm.MNU_Tools_Graph.PerformClick()
+
+        Assert.Null(Failed)
+        Assert.Equal(2, Areas)
+    End Sub
+
     ' The first graph has one y axis; with its autoscale off, a typed minimum moves the axis.
     <Fact>
     Public Sub GraphFormatTakesATypedYMinimum()
