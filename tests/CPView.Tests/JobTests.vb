@@ -232,6 +232,32 @@ Public Class JobTests
         Assert.InRange(Number(Result(propertyEnum.propertyPressure, 1)), 101.3, 101.7)
     End Sub
 
+    ' 1 N/cm is 100000 dyn/cm, the surface tension's default unit.
+    <Fact>
+    Public Sub SurfaceTensionInNewtonsPerCentimetre()
+        Dialogs.Answer(Of OutputPreferenceForm)(
+            Sub(frm)
+                frm.LST_UnusedParameters.AFTListSetSelectedItem(CInt(propertyEnum.propertySurfaceTension))
+                frm.BTN_Add.PerformClick()
+                frm.BTN_OK.PerformClick()
+            End Sub)
+        MainForm.MNU_Tools_OutputControl.PerformClick()
+        CalculateWaterAt100C()
+        ' 58.91 dyn/cm by IAPWS.
+        Dim DynPerCm As Double = Number(Result(propertyEnum.propertySurfaceTension, 1))
+        Assert.InRange(DynPerCm, 57, 61)
+
+        Dim Row As Integer = Array.FindIndex(OutputData.ShownParameters, Function(p) p.PropertyIndex = propertyEnum.propertySurfaceTension)
+        Dialogs.Answer(Of UnitChangeForm)(Sub(frm)
+                                              frm.LST_Units.SelectedItem = "N/cm"
+                                              frm.BTN_OK.PerformClick()
+                                          End Sub)
+        Raise(MainForm.GRD_Output, "OnCellDoubleClick", New DataGridViewCellEventArgs(0, Row))
+        ' Calculated again in the column's new unit.
+        Assert.True(CalculateAsShown(inputmodeEnum.inputmodeSingle))
+        Assert.InRange(Number(Result(propertyEnum.propertySurfaceTension, 1)) * 100000 / DynPerCm, 0.99, 1.01)
+    End Sub
+
     <Fact>
     Public Sub OutputControlDropsAParameterAndAppliesPreferredUnits()
         ParameterData.PreferredUnits(PropOutputParams(propertyEnum.propertyPressure).UnitType) = "kPa"
