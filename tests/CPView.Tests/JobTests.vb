@@ -117,6 +117,41 @@ Public Class JobTests
         Assert.Equal({"methane (40%)", "nitrogen (60%)"}, Root.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text).ToArray())
     End Sub
 
+    ' A comma in the mixture's name is written as Chr(21), so the file imports with the name whole.
+    <Fact>
+    Public Sub MixtureNameWithACommaSurvivesExportAndImport()
+        Dim CptFile As String = TempFile("Dry gas.cpt")
+        Dim Imported As String = ""
+        Dialogs.AnswerMessage(DialogResult.OK)
+        Dialogs.Answer(Of CreateMixtureForm)(
+            Sub(frm)
+                FillFluidList(frm)
+                For Each Part As String() In {New String() {"methane", "40"}, New String() {"nitrogen", "60"}}
+                    frm.LVW_AvailableFluids.SelectedItems.Clear()
+                    frm.LVW_AvailableFluids.Items.Cast(Of ListViewItem).First(Function(i) i.Text = Part(0)).Selected = True
+                    frm.TXT_Fraction.Text = Part(1)
+                    frm.BTN_AddToMixture.PerformClick()
+                Next
+                frm.TXT_NewMixtureName.Text = "Gas, dry"
+                Dialogs.AnswerFile(CptFile)
+                frm.BTN_ExportMixture.PerformClick()
+                frm.BTN_Cancel.PerformClick()
+            End Sub)
+        MainForm.BTN_CreateMixture.PerformClick()
+
+        Dialogs.AnswerMessage(DialogResult.OK)
+        Dialogs.Answer(Of CreateMixtureForm)(
+            Sub(frm)
+                FillFluidList(frm)
+                Dialogs.AnswerFile(CptFile)
+                frm.BTN_ImportMixture.PerformClick()
+                Imported = frm.TXT_NewMixtureName.Text
+                frm.BTN_Cancel.PerformClick()
+            End Sub)
+        MainForm.BTN_CreateMixture.PerformClick()
+        Assert.Equal("Gas, dry", Imported)
+    End Sub
+
     <Fact>
     Public Sub AliasSetAndResetThenRemoveFluid()
         PickFluid("water")
@@ -195,6 +230,32 @@ Public Class JobTests
         Raise(MainForm.GRD_Output, "OnCellDoubleClick", New DataGridViewCellEventArgs(0, Row))
         Assert.Contains("kPa", CStr(MainForm.GRD_Output(0, Row).Value))
         Assert.InRange(Number(Result(propertyEnum.propertyPressure, 1)), 101.3, 101.7)
+    End Sub
+
+    ' 1 N/cm is 100000 dyn/cm, the surface tension's default unit.
+    <Fact>
+    Public Sub SurfaceTensionInNewtonsPerCentimetre()
+        Dialogs.Answer(Of OutputPreferenceForm)(
+            Sub(frm)
+                frm.LST_UnusedParameters.AFTListSetSelectedItem(CInt(propertyEnum.propertySurfaceTension))
+                frm.BTN_Add.PerformClick()
+                frm.BTN_OK.PerformClick()
+            End Sub)
+        MainForm.MNU_Tools_OutputControl.PerformClick()
+        CalculateWaterAt100C()
+        ' 58.91 dyn/cm by IAPWS.
+        Dim DynPerCm As Double = Number(Result(propertyEnum.propertySurfaceTension, 1))
+        Assert.InRange(DynPerCm, 57, 61)
+
+        Dim Row As Integer = Array.FindIndex(OutputData.ShownParameters, Function(p) p.PropertyIndex = propertyEnum.propertySurfaceTension)
+        Dialogs.Answer(Of UnitChangeForm)(Sub(frm)
+                                              frm.LST_Units.SelectedItem = "N/cm"
+                                              frm.BTN_OK.PerformClick()
+                                          End Sub)
+        Raise(MainForm.GRD_Output, "OnCellDoubleClick", New DataGridViewCellEventArgs(0, Row))
+        ' Calculated again in the column's new unit.
+        Assert.True(CalculateAsShown(inputmodeEnum.inputmodeSingle))
+        Assert.InRange(Number(Result(propertyEnum.propertySurfaceTension, 1)) * 100000 / DynPerCm, 0.99, 1.01)
     End Sub
 
     <Fact>
@@ -552,6 +613,65 @@ Public Class JobTests
         Next
     End Sub
 
+    ' A graph with a second y axis on the same plot, then stacked: the second axis gets its own area.
+    <Fact>
+    Public Sub GraphTurnsStackedAfterASecondAxis()
+        Dim Areas As Integer, Failed As Exception = Nothing
+        PickFluid("water")
+        Assert.True(Calculate(inputmodeEnum.inputmode2ndRange, propertyEnum.propertySaturatedLiquid, Nothing, {},
+                              propertyEnum.propertyTemperature, "deg. C", {"100", "150", "25"}))
+        Dialogs.Answer(Of GraphPropertiesForm)(
+            Sub(frm)
+                Try
+                    frm.BTN_Parameters.PerformClick()
+                    frm.CHK_UseSecondaryAxis.Checked = True
+                    frm.BTN_Parameters_Apply.PerformClick()
+                    frm.BTN_Parameters.PerformClick()
+                    frm.CHK_UseStackedGraph.Checked = True
+                    frm.BTN_Parameters_Apply.PerformClick()
+                    Areas = frm.GRA_Curve.ChartAreas.Count
+                Catch ex As Exception
+                    Failed = ex
+                End Try
+                frm.BTN_Close.PerformClick()
+            End Sub)
+        MainForm.MNU_Tools_Graph.PerformClick()
+
+        Assert.Null(Failed)
+        Assert.Equal(2, Areas)
+    End Sub
+
+    ' The first graph has one y axis; with its autoscale off, a typed minimum moves the axis.
+    <Fact>
+    Public Sub GraphFormatTakesATypedYMinimum()
+        Dim Wanted, Shown As Double, Failed As Exception = Nothing
+        PickFluid("water")
+        Assert.True(Calculate(inputmodeEnum.inputmode2ndRange, propertyEnum.propertySaturatedLiquid, Nothing, {},
+                              propertyEnum.propertyTemperature, "deg. C", {"100", "150", "25"}))
+        Dialogs.Answer(Of GraphPropertiesForm)(
+            Sub(frm)
+                Dialogs.Answer(Of GraphCustomizationForm)(
+                    Sub(c)
+                        Try
+                            ' The y-axis autoscale box the dialog shows.
+                            If c.CHK_YAxis_AutoScale.Visible Then c.CHK_YAxis_AutoScale.Checked = False Else c.CHK_PrimaryYAxis_AutoScale.Checked = False
+                            Wanted = Math.Floor(frm.GRA_Curve.ChartAreas("Primary").AxisY.Minimum) - 10
+                            c.TXT_PrimaryYAxis_Minimum.Text = CStr(Wanted)
+                        Catch ex As Exception
+                            Failed = ex
+                        End Try
+                        c.BTN_Close.PerformClick()
+                    End Sub)
+                frm.BTN_Format.PerformClick()
+                Shown = frm.GRA_Curve.ChartAreas("Primary").AxisY.Minimum
+                frm.BTN_Close.PerformClick()
+            End Sub)
+        MainForm.MNU_Tools_Graph.PerformClick()
+
+        Assert.Null(Failed)
+        Assert.Equal(Wanted, Shown)
+    End Sub
+
     <Fact>
     Public Sub ExitWritesLastFilesToIni()
         Dim CpvFile As String = TempFile("Saved.cpv")
@@ -561,6 +681,16 @@ Public Class JobTests
         MainForm.MNU_File_Exit.PerformClick()
         Assert.False(MainForm.Visible)
         Assert.Contains(CpvFile, IO.File.ReadAllText(INI_FileName))
+    End Sub
+
+    ' A quality of 150 % at the first point is refused, so no results are shown, though the second
+    ' point (50 %) alone would calculate.
+    <Fact>
+    Public Sub TwoPointsStopWhenTheFirstPointIsRefused()
+        PickFluid("water")
+        Assert.False(Calculate(inputmodeEnum.inputmodeTwoPoints, propertyEnum.propertyQuality, Nothing, {"150", "50"},
+                               propertyEnum.propertyTemperature, "deg. C", {"100", "100"}))
+        Assert.Contains("Quality must be greater than or equal to zero", Dialogs.Messages.Last())
     End Sub
 
 End Class

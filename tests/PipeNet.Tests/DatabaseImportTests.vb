@@ -449,6 +449,79 @@ Public Class DatabaseImportTests
         Assert.Equal(JctIndexFromTag(2), PipeObj(1).DownstreamJctIndex)
     End Sub
 
+    ' EPANET file whose check-valve pipe 1 is followed by pipe 2 with no status field, only the
+    ' comment marker: pipe 2 is open, so it still joins junctions 2 and 3 (a check-valve pipe gets
+    ' a valve in its path).
+    <Fact>
+    Public Sub EpanetImportTakesAPipeWithoutStatusAsOpen()
+        Dim Inp As String = TempFile("CheckValve.inp")
+        IO.File.WriteAllLines(Inp, {
+            "[JUNCTIONS]", " 2  10  0  ;", " 3  10  5  ;", "",
+            "[RESERVOIRS]", " 1  100  ;", "",
+            "[PIPES]", " 1  1  2  1000  12  100  0  CV  ;", " 2  2  3  1000  12  100  0  ;", "",
+            "[OPTIONS]", " Units  GPM", " Headloss  H-W", "",
+            "[COORDINATES]", " 1  0  0", " 2  100  0", " 3  200  0", "",
+            "[END]"})
+        Dim frm As New TransferEPA_Form
+        frm.Initialize("Import")
+        frm.Show()
+        frm.TXT_Path.Text = Inp
+        frm.Btn_Import.Enabled = True
+        frm.Btn_Import.PerformClick()
+        Assert.Empty(Dialogs.Messages)
+        Assert.Equal(JctIndexFromTag(2), PipeObj(PipeIndexFromTag(2)).UpstreamJctIndex)
+        Assert.Equal(JctIndexFromTag(3), PipeObj(PipeIndexFromTag(2)).DownstreamJctIndex)
+    End Sub
+
+    ' A check valve between pipes of absolute roughness 0.12 inches exported to EPANET: the check
+    ' valve's pipe (status CV) is written with the roughness in millifeet, 10, as the other pipes are.
+    <Fact>
+    Public Sub EpanetExportWritesACheckValvesRoughnessInMillifeet()
+        BuildTwoPressureModel()
+        Dim Api As New AFTAPI.AFTAPIService
+        Assert.Equal("", Api.AFTAPIAddJctByCoords(JunctionTypeEnum.CHECK_VALVE, 3, 250, 300))
+        Assert.Equal("", Api.AFTAPIAddPipe(2, 1, 3))
+        Assert.Equal("", Api.AFTAPIAddPipe(3, 3, 2))
+        AutoConnectAll(False)
+        JctObj(JctIndexFromTag(3)).ElevationUnits = "feet"
+        For P As Integer = 1 To MaxPipeIndex
+            With PipeObj(P)
+                If P > 1 Then .LengthUnits = "feet" : .AddLengthSegment(100) : .IDUnits = "feet" : .ID = 0.05
+                .RoughnessType = frictionModels.frictionAbsolute : .RoughnessUnits = "inches" : .Roughness = 0.12
+            End With
+        Next
+        Dim Inp As String = TempFile("Export.inp")
+        Dim frm As New TransferEPA_Form
+        frm.Initialize("Export")
+        frm.Show()
+        frm.TXT_Path.Text = Inp
+        frm.BTN_Export.Enabled = True
+        frm.BTN_Export.PerformClick()
+        Assert.Equal({"The export was successful."}, Dialogs.Messages)
+        Dim CheckValve As String() = IO.File.ReadAllLines(Inp).Single(Function(L) L.EndsWith(vbTab & "CV")).Split(ControlChars.Tab)
+        Assert.Equal("10", CheckValve(5))
+    End Sub
+
+    ' An EPANET file in GPM with the D-W head loss model gives roughness in millifeet: 0.15 is
+    ' imported as 0.00015 feet.
+    <Fact>
+    Public Sub EpanetImportReadsDarcyWeisbachRoughnessInMillifeet()
+        Dim Inp As String = TempFile("DW.inp")
+        IO.File.WriteAllLines(Inp, {
+            "[JUNCTIONS]", " 2  10  5  ;", "", "[RESERVOIRS]", " 1  100  ;", "",
+            "[PIPES]", " 1  1  2  1000  12  0.15  0  Open  ;", "",
+            "[OPTIONS]", " Units  GPM", " Headloss  D-W", "",
+            "[COORDINATES]", " 1  0  0", " 2  100  0", "", "[END]"})
+        Dim frm As New TransferEPA_Form
+        frm.Initialize("Import")
+        frm.Show()
+        frm.TXT_Path.Text = Inp
+        frm.Btn_Import.Enabled = True
+        frm.Btn_Import.PerformClick()
+        Assert.Equal("feet", PipeObj(1).RoughnessUnits)
+        Assert.InRange(PipeObj(1).Roughness, 0.000149, 0.000151)
+    End Sub
+
     ' Database, Pipe Material, Import File: a comma file whose first row has a zero diameter (Yes to
     ' go on reading) and whose second row is "Import Steel,2 inch,STD,2.067"; the material is stored
     ' with that size and type and with its friction data set, "Standard".

@@ -109,6 +109,24 @@ Public Class WorkspaceDisplayTests
         Assert.Equal(Drawing.Color.White.ToArgb(), Drawn(Line).ToArgb())
     End Sub
 
+    ' The two-pressure model and an annotation box dragged from (200, 200) to (300, 260), Edit,
+    ' Select All, Arrange, Rotate Objects Right: the box keeps its 100 x 60 size (it shrank to
+    ' nothing).
+    <Fact>
+    Public Sub RotatingObjectsKeepsTheAnnotationsSize()
+        BuildTwoPressureModel()
+        FORMMDI.MNU_EditCreateAnnotation()
+        Dialogs.Answer(Of AnnotationForm)(Sub(f)
+                                                f.txtLabel.Text = "Note"
+                                                f.BTN_OK.PerformClick()
+                                            End Sub)
+        Mouse(1, New Drawing.PointF(200, 200), New Drawing.PointF(300, 260), New Drawing.PointF(300, 260))
+        FORMMDI.MNU_EditSelectAll()
+        FORMMDI.MNU_ArrangeRotateObjectsRight()
+        Assert.Empty(Dialogs.Messages)
+        Assert.Equal(New Drawing.SizeF(100, 60), AnnotationMgr(1).GoAnnotation.Bounds.Size)
+    End Sub
+
     ' The annotation window answered with Act once its Shown handler has run, as a user answers it
     ' (the handler lets messages through, then sets the preview's line); Mono marks a form shown
     ' in this field.
@@ -385,6 +403,30 @@ Public Class WorkspaceDisplayTests
             Dim Middle As Drawing.Point = CType(Chart.Diagram, DevExpress.XtraCharts.XYDiagram2D).DiagramToPoint(500, 14.75).Point
             Assert.Contains(Chart.GetPaletteEntries(1)(0).Color.ToArgb(), From y In Enumerable.Range(Middle.Y - 1, 3) Select Picture.GetPixel(Middle.X, y).ToArgb())
         End Using
+    End Sub
+
+    ' View, Display: J1 selected in the junction list, shifted right three times to the last
+    ' column (not shown), OK: J1 is no longer shown (it stayed shown, 5), and the window opened
+    ' again counts 1 junction shown.
+    <Fact>
+    Public Sub DisplayWindowHidesAJunction()
+        BuildTwoPressureModel()
+        Dialogs.Answer(Of WorkspaceDisplayForm)(Sub(f)
+                                                    f.LST_ShowJcts.SetSelected(f.LST_ShowJcts.AFTListGetIndex(JctIndexFromTag(1)), True)
+                                                    For i As Integer = 1 To 3
+                                                        f.BTN_JShiftRight.PerformClick()
+                                                    Next
+                                                    f.BTN_OK.PerformClick()
+                                                End Sub)
+        FORMMDI.MNU_ViewDisplay()
+        Assert.Equal(0, JctObj(JctIndexFromTag(1)).ShowOnWorkspace)
+        Dim Shown As String = Nothing
+        Dialogs.Answer(Of WorkspaceDisplayForm)(Sub(f)
+                                                    Shown = f.LBL_ShownNum_Junction.Text
+                                                    f.BTN_Cancel.PerformClick()
+                                                End Sub)
+        FORMMDI.MNU_ViewDisplay()
+        Assert.Equal("1", Shown)
     End Sub
 
     ' The two-pressure model with a second pipe P2 from J1, 2000 ft long, to J3 at 14.7 psia, run
