@@ -1,6 +1,5 @@
 Option Strict Off
 Option Explicit On
-Imports System.Runtime.InteropServices
 
 ''' <summary>
 ''' Module-level state means only one folder dialog can run at a time, because the callback reads
@@ -152,8 +151,8 @@ Module Browser
                 BrowseForFolder = conErrorExtendedError
             End If
             ' This frees the item the dialog returned, and on cancel the value passed is 0.
-            Marshal.FreeCoTaskMem(New IntPtr(pidl)) 'Free the memory
-            Marshal.FreeCoTaskMem(New IntPtr(bi.pidlRoot))
+            Runtime.InteropServices.Marshal.FreeCoTaskMem(New IntPtr(pidl)) 'Free the memory
+            Runtime.InteropServices.Marshal.FreeCoTaskMem(New IntPtr(bi.pidlRoot))
         Else
             ' If the start folder cannot be resolved, no dialog is shown.
             BrowseForFolder = conErrorExtendedError
