@@ -295,9 +295,6 @@ Friend Class PrintFormatForm
 	''' </summary>
 	Private Sub LoadSelections(ByVal pf As PrintFormatProps)
 		
-        Dim SelectedIndecies As New List(Of Integer)
-		Dim var As String
-		
         ' If the parent form is neither type, mvarFormUsageType keeps its previous value, which is
         ' formUsageInput before the first assignment.
         If TypeOf pf.ParentForm Is OutputForm Then
@@ -321,91 +318,41 @@ Friend Class PrintFormatForm
             CHK_NewPage.CheckState = System.Windows.Forms.CheckState.Unchecked
         End If
 		
-		Dim Index As Integer = 0
-        Dim SelectedIndex As Integer
-		
-		For Each var In pf.General.Keys
-			If pf.General(var).Show Then
-                'Add text to list
-                LST_General.AFTListAdd(pf.General(var).Text, Index)
-                'Enable selected switch
-                If pf.General(var).Selected Then SelectedIndecies.Add(Index)
-                'Increment index
-                Index = Index + 1
-            End If
-        Next
-
-        ' With no selected item, LST_Pipes_SelectedIndexChanged takes no action while the checks
-        ' are applied.
-        LST_General.SelectedIndex = -1
-
-        For Each SelectedIndex In SelectedIndecies
-            LST_General.SetItemChecked(SelectedIndex, True)
-        Next
-
-        SelectedIndecies.Clear()
-
-		Index = 0
-		
-		For Each var In pf.Pipe.Keys
-			If pf.Pipe(var).Show Then
-                'Add text to list
-                LST_Pipes.AFTListAdd(pf.Pipe(var).Text, Index)
-                'Enable selected switch
-                If pf.Pipe(var).Selected Then SelectedIndecies.Add(Index)
-                'Increment index
-                Index = Index + 1
-            End If
-        Next
-        LST_Pipes.SelectedIndex = -1
-
-        For Each SelectedIndex In SelectedIndecies
-            LST_Pipes.SetItemChecked(SelectedIndex, True)
-        Next
-
-        SelectedIndecies.Clear()
-		
-		Index = 0
-		
-		For Each var In pf.Junction.Keys
-			If pf.Junction(var).Show Then
-                'Add text to list
-                LST_Junctions.AFTListAdd(pf.Junction(var).Text, Index)
-				'Enable selected switch
-                If pf.Junction(var).Selected Then SelectedIndecies.Add(Index)
-                'Increment index
-                Index = Index + 1
-            End If
-        Next
-        LST_Junctions.SelectedIndex = -1
-
-        For Each SelectedIndex In SelectedIndecies
-            LST_Junctions.SetItemChecked(SelectedIndex, True)
-        Next
-
-        SelectedIndecies.Clear()
-		
-		Index = 0
-		
-		For Each var In pf.Special.Keys
-			If pf.Special(var).Show Then
-                'Add text to list
-                LST_Special.AFTListAdd(pf.Special(var).Text, Index)
-                'Enable selected switch
-                If pf.Special(var).Selected Then SelectedIndecies.Add(Index)
-                'Increment index
-                Index = Index + 1
-            End If
-        Next
-        LST_Special.SelectedIndex = -1
-
-        For Each SelectedIndex In SelectedIndecies
-            LST_Special.SetItemChecked(SelectedIndex, True)
-        Next
-
-        SelectedIndecies.Clear()
-		
+        LoadSelectionList(LST_General, pf.General)
+        LoadSelectionList(LST_Pipes, pf.Pipe)
+        LoadSelectionList(LST_Junctions, pf.Junction)
+        LoadSelectionList(LST_Special, pf.Special)
+	
 	End Sub
+	
+	''' <summary>
+	''' Lists the entries of one group that have Show set, then checks the selected ones.
+	''' </summary>
+    Private Sub LoadSelectionList(ByVal List As AFTCheckedListBox, ByVal Items As Dictionary(Of String, PrintInfo))
+
+        Dim SelectedIndecies As New List(Of Integer)
+        Dim Index As Integer = 0
+
+        For Each var As String In Items.Keys
+            If Items(var).Show Then
+                'Add text to list
+                List.AFTListAdd(Items(var).Text, Index)
+                'Enable selected switch
+                If Items(var).Selected Then SelectedIndecies.Add(Index)
+                'Increment index
+                Index = Index + 1
+            End If
+        Next
+
+        ' With no selected item, the list's SelectedIndexChanged handler takes no action while the
+        ' checks are applied.
+        List.SelectedIndex = -1
+
+        For Each SelectedIndex As Integer In SelectedIndecies
+            List.SetItemChecked(SelectedIndex, True)
+        Next
+
+    End Sub
 	
 	''' <summary>
 	''' In the output window or batch mode, checking the item whose list value is 1 unchecks the one
