@@ -776,4 +776,16 @@ Partial Module CommonControls
         If ParameterMagnitudeRefused(TXT_Parameter, Description, MinValue, MinValueType, MaxValue, MaxValueType, NumberOnly) Then ErrorFlag = True
     End Sub
 
+    ''' <summary>
+    ''' Builds an icon that owns its own handle and releases the temporary handle and bitmap.
+    ''' </summary>
+    Friend Function MakeOwnedIcon(ByVal Bmp As System.Drawing.Bitmap) As Global.System.Drawing.Icon
+        Using Bmp
+            Dim hIcon As IntPtr = Bmp.GetHicon()
+            Dim Result As Global.System.Drawing.Icon = CType(Global.System.Drawing.Icon.FromHandle(hIcon).Clone(), Global.System.Drawing.Icon)
+            DestroyIcon(hIcon)
+            Return Result
+        End Using
+    End Function
+
 End Module

@@ -67,13 +67,10 @@ Public Class MDIControls
             Dim temp_bitmap As Bitmap = DirectCast(tabTop.SelectedTabPage.Image.Clone(), Bitmap)
             If temp_bitmap Is Nothing Then
             Else
-                Dim hIcon As IntPtr = temp_bitmap.GetHicon()
-                Dim newIcon As System.Drawing.Icon = DirectCast(System.Drawing.Icon.FromHandle(hIcon).Clone(), System.Drawing.Icon)
-                temp_bitmap.Dispose()
+                Dim newIcon As System.Drawing.Icon = MakeOwnedIcon(temp_bitmap)
                 Me.Icon = newIcon
                 If tabIcon IsNot Nothing Then tabIcon.Dispose()
                 tabIcon = newIcon
-                DestroyIcon(hIcon)
             End If
         Catch ex As Exception
         End Try

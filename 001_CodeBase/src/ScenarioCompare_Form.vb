@@ -23,18 +23,6 @@ Public Class ScenarioCompare_Form
   Dim AdjustControlsOnCompareClick As Boolean = False
   Dim SuppressToggleEvent As Boolean = False
 
-  ''' <summary>
-  ''' Builds an icon that owns its own handle and releases the temporary handle and bitmap.
-  ''' </summary>
-  Private Function MakeOwnedIcon(ByVal Bmp As System.Drawing.Bitmap) As Global.System.Drawing.Icon
-    Using Bmp
-      Dim hIcon As IntPtr = Bmp.GetHicon()
-      Dim Result As Global.System.Drawing.Icon = CType(Global.System.Drawing.Icon.FromHandle(hIcon).Clone(), Global.System.Drawing.Icon)
-      DestroyIcon(hIcon)
-      Return Result
-    End Using
-  End Function
-
   Private Sub BTN_Compare_Click(sender As System.Object, e As System.EventArgs) Handles BTN_Compare.Click
     If AncestralDataSelect.NumScenariosSelectedInTree(Nothing) < 2 Then
       ShowMessage("At least two scenarios must be selected from the tree in order to compare", Windows.Forms.MessageBoxButtons.OK,

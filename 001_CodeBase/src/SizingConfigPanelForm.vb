@@ -100,11 +100,7 @@ Public Class SizingConfigPanelForm
 	End Sub
 
 	Private Sub SizingConfigPanel_Load(sender As Object, e As EventArgs) Handles Me.Load
-    Dim hIcon As IntPtr = My.Resources.renvevia16_Ruler.GetHicon
-    Using tmpIcon As Icon = Icon.FromHandle(hIcon)
-      Me.Icon = CType(tmpIcon.Clone(), Icon)
-    End Using
-    DestroyIcon(hIcon)
+    Me.Icon = MakeOwnedIcon(My.Resources.renvevia16_Ruler)
 
     CommonControls.SetFonts(Me)
 		CommonControls.SetFormStyles(Me, 0)

@@ -202,12 +202,7 @@ Partial Friend Class VisualReport_Form
 
     Friend Sub Form_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Load
         SetFonts(Me)
-        Dim FORMIcon As Bitmap
-        FORMIcon = New Bitmap(FORMMenus.tb_Window_VisualReport.Image) 'set icons from toolbar buttons
-        Dim hIcon As IntPtr = FORMIcon.GetHicon()
-        Me.Icon = CType(System.Drawing.Icon.FromHandle(hIcon).Clone(), System.Drawing.Icon)
-        DestroyIcon(hIcon)
-        FORMIcon.Dispose()
+        Me.Icon = MakeOwnedIcon(New Bitmap(FORMMenus.tb_Window_VisualReport.Image)) 'set icons from toolbar buttons
         AddToolBar(StandaloneBarDockControl1, FORMMenus.tsb_Visual_Report)
         ' This replaces the designer's Tag string with the PrimaryWindowEnum value.
         Me.Tag = PrimaryWindowEnum.VISUAL_REPORT_WINDOW

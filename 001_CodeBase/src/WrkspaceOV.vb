@@ -22,13 +22,7 @@ Public Class WrkspaceOV
         SetFonts(Me)
         RenveviaTrackBar1.ColorElapsedInner = SystemColors.ControlDark
         RenveviaTrackBar1.ColorElapsedOuter = SystemColors.ControlDark
-        Using Bitmap As New Bitmap(My.Resources.renvevia16_Window_Details)
-            Dim hIcon As IntPtr = Bitmap.GetHicon
-            Using tmpIcon As System.Drawing.Icon = System.Drawing.Icon.FromHandle(hIcon)
-                Me.Icon = CType(tmpIcon.Clone(), System.Drawing.Icon)
-            End Using
-            DestroyIcon(hIcon)
-        End Using
+        Me.Icon = MakeOwnedIcon(My.Resources.renvevia16_Window_Details)
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
