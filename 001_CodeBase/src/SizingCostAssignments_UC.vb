@@ -480,11 +480,10 @@ Partial Friend Class SizingCostAssignments_UC
                 Else
                     Dim TmpSortedList(MaxJctIndex) As Integer
                     FillJctArray(ObjSelectEnum.ObjSelectAll, TmpSortedList, TempInt, True, -1, JunctionTypeEnum.PUMP)
-                    Dim NumPumps As Integer = Array.IndexOf(TmpSortedList, 0, 1) - 1
-                    If NumPumps < 0 Then NumPumps = TmpSortedList.Length - 1
-                    For i As Integer = NumPumps To 1 Step -1
-                        ' Same back-to-front copy as for pipes, over the filled entries only.
-                        SortedList(NumPumps + 1 - i) = TmpSortedList(i)
+                    For i As Integer = TmpSortedList.Length - 1 To 1 Step -1
+                        ' Same back-to-front copy as for pipes; FillJctArray trims the array to the
+                        ' pumps found.
+                        SortedList(TmpSortedList.Length - i) = TmpSortedList(i)
                     Next
                 End If
             Case sizecostTypeEnum.sizecostCVs
@@ -493,10 +492,8 @@ Partial Friend Class SizingCostAssignments_UC
                 Else
                     Dim TmpSortedList(MaxJctIndex) As Integer
                     FillJctArray(ObjSelectEnum.ObjSelectAll, TmpSortedList, TempInt, True, -1, JunctionTypeEnum.CONTROL_VALVE)
-                    Dim NumCVs As Integer = Array.IndexOf(TmpSortedList, 0, 1) - 1
-                    If NumCVs < 0 Then NumCVs = TmpSortedList.Length - 1
-                    For i As Integer = NumCVs To 1 Step -1
-                        SortedList(NumCVs + 1 - i) = TmpSortedList(i)
+                    For i As Integer = TmpSortedList.Length - 1 To 1 Step -1
+                        SortedList(TmpSortedList.Length - i) = TmpSortedList(i)
                     Next
                 End If
             Case sizecostTypeEnum.sizecostJcts
