@@ -433,10 +433,8 @@ GetOutNow:
         If State Then
             ' -1 marks a style that was never set. It becomes 0, which, like a stored 0 (Solid), shows
             ' the line style.
-            If WorkspacePref.GridLineStyle = -1 Then     'On first load we need to set a default
-                WorkspacePref.GridLineStyle = 0
-                FORMWorkspace.DiagramWS.GridStyle = GoViewGridStyle.Line
-            ElseIf WorkspacePref.GridLineStyle = 0 Then
+            If WorkspacePref.GridLineStyle = -1 Then WorkspacePref.GridLineStyle = 0 'On first load we need to set a default
+            If WorkspacePref.GridLineStyle = 0 Then
                 FORMWorkspace.DiagramWS.GridStyle = GoViewGridStyle.Line
             Else
                 ' The stored integer is assigned straight to the GoDiagram style enum, which

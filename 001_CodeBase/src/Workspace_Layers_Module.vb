@@ -1212,8 +1212,6 @@ Module Workspace_Layers_Module
                     Return ParamValidEnum.ParamInvalid
                 End If
             Next
-        Else
-            Return ParamValidEnum.ParamInvalid
         End If
         Return ParamValidEnum.ParamInvalid
     End Function
