@@ -609,16 +609,7 @@ Partial Friend Class GraphPropertiesForm
             Return False
         End If
 
-        ' A flat series would give an axis with no height, so each end moves by a quarter of the
-        ' value. E.g. 8 becomes 6 to 10, and an all-zero series becomes -0.25 to 0.25.
-        If Minimum = Maximum Then
-            Minimum = Minimum - Math.Abs(Minimum / 4)
-            Maximum = Maximum + Math.Abs(Maximum / 4)
-            If Minimum = 0 AndAlso Maximum = 0 Then
-                Minimum = Minimum - 1 / 4
-                Maximum = Maximum + 1 / 4
-            End If
-        End If
+        WidenFlatRange(Minimum, Maximum)
 
         YAxis.Minimum = Minimum
         YAxis.Maximum = Maximum
@@ -633,6 +624,21 @@ Partial Friend Class GraphPropertiesForm
         Return True
 
     End Function
+
+    ''' <summary>
+    ''' A flat series would give an axis with no height, so each end moves by a quarter of the
+    ''' value. E.g. 8 becomes 6 to 10, and an all-zero series becomes -0.25 to 0.25.
+    ''' </summary>
+    Private Shared Sub WidenFlatRange(ByRef Minimum As Double, ByRef Maximum As Double)
+        If Minimum = Maximum Then
+            Minimum = Minimum - Math.Abs(Minimum / 4)
+            Maximum = Maximum + Math.Abs(Maximum / 4)
+            If Minimum = 0 AndAlso Maximum = 0 Then
+                Minimum = Minimum - 1 / 4
+                Maximum = Maximum + 1 / 4
+            End If
+        End If
+    End Sub
 
     Private Function PlotSecondary(ByVal stacked As Boolean) As Boolean
         '-----------------------------------------------------------------------------------------
@@ -840,14 +846,7 @@ Partial Friend Class GraphPropertiesForm
 
             ' Y-axis settings
             '----------------
-            If Minimum = Maximum Then
-                Minimum = Minimum - Math.Abs(Minimum / 4)
-                Maximum = Maximum + Math.Abs(Maximum / 4)
-                If Minimum = 0 AndAlso Maximum = 0 Then
-                    Minimum = Minimum - 1 / 4
-                    Maximum = Maximum + 1 / 4
-                End If
-            End If
+            WidenFlatRange(Minimum, Maximum)
 
             YAxis.Minimum = Minimum
             YAxis.Maximum = Maximum
