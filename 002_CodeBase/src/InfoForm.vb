@@ -185,9 +185,7 @@ Friend Class InfoForm
         System.Windows.Forms.Cursor.Current = Cursors.Default
         ' Show is modeless, so this returns before any button is pressed. The answer is left in
         ' DialogResult by the button handlers.
-        Dim SavedHelpTopic As Long = HelpTopic
         Me.Show()
-        HelpTopic = SavedHelpTopic
         System.Windows.Forms.Cursor.Current = SavedCursor
 
     End Sub
@@ -270,9 +268,7 @@ Friend Class InfoForm
         BTN_No.Left = CType(z - BTN_No.Width / 2, Integer)
         BTN_Cancel.Left = CType(z + BTN_No.Width / 2 + x, Integer)
 
-        Dim SavedHelpTopic As Long = HelpTopic
         Me.Show()
-        HelpTopic = SavedHelpTopic
 
     End Sub
 
@@ -385,10 +381,8 @@ Friend Class InfoForm
 
         SendMessage(LST_Info.Handle, &H194, &H708, 0&)
 
-        ' Load resets HelpTopic and SizeInfo to 0. ShowOKCancel and ShowYesNoCancel put back the
-        ' HelpTopic set before their Show runs Load.
-        HelpTopic = 0
-
+        ' Load resets SizeInfo to 0, so a value set before Load runs does not survive it. HelpTopic
+        ' set before Show is kept.
         mvarSizeInfo = 0
 
     End Sub
