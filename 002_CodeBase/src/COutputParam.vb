@@ -67,11 +67,7 @@ Imports VB = Microsoft.VisualBasic
     Private mVRText As String
     Private mDescription As String
     Private mOutputCtrlNameEnglish, mHeaderTextENGLISH, mVRTextENGLISH As String
-    ''' <summary>
-    ''' Both fields are declared As String, so UsesUnits turns its Boolean into text on every set
-    ''' and back on every get. Option Strict Off allows this.
-    ''' </summary>
-    Private mUsesUnits, mUnits As String
+    Private mUsesUnits As Boolean, mUnits As String
     Private mUnitType As Integer
     Private mTempUnits As String
 
@@ -209,7 +205,7 @@ Imports VB = Microsoft.VisualBasic
 
     Public Property UsesUnits() As Boolean
         Get
-            UsesUnits = VB.Len(mUsesUnits) > 0 AndAlso CBool(mUsesUnits)
+            UsesUnits = mUsesUnits
         End Get
         Set(ByVal Value As Boolean)
             mUsesUnits = Value
