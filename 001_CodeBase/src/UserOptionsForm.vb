@@ -994,19 +994,13 @@ Public Class UserOptionsForm
         Dim getSizeStatus As Integer
         Dim UnitPrefHeadingFound As Boolean
         Dim ParamPrefHeadingFound As Boolean
-        Dim SaveParameterInfo As ParameterSpecs
 
         Dim GenPrefStr As String = ""
 
-        ' The current parameter data is kept so it can be put back after reading the file.
-        SaveParameterInfo.Initialize()
         TempString = ""
         FileName = ""
         UnitPrefHeadingFound = False
         ParamPrefHeadingFound = False
-
-        'save parameters
-        SaveParameterInfo = ParameterData
 
         If (UnitPrefHeadingFound = False) And (ParamPrefHeadingFound = False) Then
             With FORMMDI.CMDialogOpen
@@ -1062,7 +1056,6 @@ Public Class UserOptionsForm
             End If
             'Postpone applying temperary units change until user wants to apply
             ParamPrefRead(NOSIZE, TempString)
-            ParamPrefHeadingFound = True
         End If
 
         'read unit settings if no option is set
@@ -1071,16 +1064,11 @@ Public Class UserOptionsForm
             LoadHeadingData(FileNum, tempSectionHeader, getSizeStatus, False, False)
             If getSizeStatus > 0 Then
                 UnitPrefRead(NOSIZE, TempString, False)
-                UnitPrefHeadingFound = True
             End If
         End If
 
         FileClose(FileNum)
 
-        ' If no heading was found in the file, restore the original parameter data
-        If (Not (UnitPrefHeadingFound Or ParamPrefHeadingFound)) Then
-            ParameterData = SaveParameterInfo
-        End If
         'drop the parameter and unit pages so they are rebuilt from the loaded values; the other
         'pages keep their unsaved edits
         UCUnitSystem = Nothing
