@@ -521,16 +521,15 @@ Partial Friend Class OutputForm
         Sort_Integer_Array_With_IntegerData(TempList, TempOrder, Total, False)
         With LocalCombo
             .BindStart()
+            For Count = 1 To Total
+                .AFTListAdd(ToSTR(TempList(Count)), TempOrder(Count))
+            Next Count
+            .BindEnd()
             If Total > 0 Then
-                For Count = 1 To Total
-                    .AFTListAdd(ToSTR(TempList(Count)), TempOrder(Count))
-                Next Count
-                .BindEnd()
                 .Visible = True
                 .SelectedIndex = 0
             Else
                 ' With no pipes shown in output, the combo is hidden and nothing is selected.
-                .BindEnd()
                 .Visible = False
             End If
         End With

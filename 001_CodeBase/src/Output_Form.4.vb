@@ -375,16 +375,15 @@ Partial Friend Class Output_Form
         Sort_Integer_Array_With_IntegerData(PipeNumbers, PipeIndices, iCount, False)
         With LocalCombo
             .BindStart()
+            For iCount2 = 1 To iCount
+                .AFTListAdd(ToSTR(PipeNumbers(iCount2)), PipeIndices(iCount2))
+            Next iCount2
+            .BindEnd()
             If iCount > 0 Then
-                For iCount2 = 1 To iCount
-                    .AFTListAdd(ToSTR(PipeNumbers(iCount2)), PipeIndices(iCount2))
-                Next iCount2
-                .BindEnd()
                 .Visible = True
                 .SelectedIndex = 0
             Else
                 ' With no pipes to show, the combo is hidden instead of left empty.
-                .BindEnd()
                 .Visible = False
             End If
         End With
