@@ -354,11 +354,10 @@ Partial Friend Class TransferEPA_Form
 
                         If JctObj(PipeObj(JUNCTION.GetDownstreamPipeIndex).DownstreamJctIndex).Name = "Bookend(downstream)" Then
                             EPA.AddPipe(downBkendNum, JctObj(PipeObj(JUNCTION.GetUpstreamPipeIndex).UpstreamJctIndex).Number, JctObj(PipeObj(JUNCTION.GetDownstreamPipeIndex).DownstreamJctIndex).Number, 1, diameter, roughness, loss, EPA_PipeStatus.CV, False, False, "", "", "", "")
-                            downBkendNum = downBkendNum + 1
                         Else
                             EPA.AddPipe(downBkendNum, upBkendNum - 1, upBkendNum, 1, diameter, roughness, loss, EPA_PipeStatus.CV, False, False, "", "", "", "")
-                            downBkendNum = downBkendNum + 1
                         End If
+                        downBkendNum = downBkendNum + 1
                         AddDownstreamBookend(JUNCTION, isHorizontal, upBkendNum, EPA, Xmax, Ymax)
                     ElseIf JUNCTION.JctType = 21 Then
                         'Export pressure relief valve and its upstream/downstream bookends
