@@ -168,14 +168,7 @@ Partial Friend Class VisualOptionsForm
 			End If
 		Next
 		For i = 1 To NumJctItems
-			If InOutType = 1 And OPT_FilterParams_AllAvailable.Checked = True Then 'output
-				For Index = 0 To LST_JctResults.AFTList.Count - 1
-					If SavedJctList(i) = (LST_JctResults.AFTList.Item(Index).Value) Then
-						LST_JctResults.SetItemChecked(Index, True)
-						Exit For
-					End If
-				Next
-			ElseIf InOutType = 1 Then 'control
+			If InOutType = 1 And OPT_FilterParams_AllAvailable.Checked = False Then 'control
 				For Index = 0 To LST_JctResults.AFTList.Count - 1
 					IDIndex = LST_JctResults.AFTList.Item(Index).Value
 					If SavedJctList(i) = (COMPDATA.OutputData.DisplayOrderJct(IDIndex).ParamID) Then
@@ -183,7 +176,7 @@ Partial Friend Class VisualOptionsForm
 						Exit For
 					End If
 				Next
-			Else 'input or trans output
+			Else 'output, input or trans output
 				For Index = 0 To LST_JctResults.AFTList.Count - 1
 					If SavedJctList(i) = (LST_JctResults.AFTList.Item(Index).Value) Then
 						LST_JctResults.SetItemChecked(Index, True)
