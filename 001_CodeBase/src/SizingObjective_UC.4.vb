@@ -38,18 +38,18 @@ Partial Friend Class SizingObjective_UC
             Exit Sub
         End If
 
-        ' This makes the GridSelectionChanged call below skip SetOptControlStatus. It is called
-        ' once, near the end, instead.
-        StatusUpdateQueued = True
         Dim MGd As RENVEVIAGrid = GRD_CostTypes
         With MGd
             ' Hatched columns cannot be picked. With no sizing only column 3 responds, and with
             ' cost report only columns 2 and 3 respond.
             If OPT_NoSizing.Checked Then
-                If mouseCol < 3 Then StatusUpdateQueued = False : Exit Sub
+                If mouseCol < 3 Then Exit Sub
             ElseIf OPT_CostReport.Checked Then
-                If mouseCol < 2 Then StatusUpdateQueued = False : Exit Sub
+                If mouseCol < 2 Then Exit Sub
             End If
+            ' This makes the GridSelectionChanged call below skip SetOptControlStatus. It is called
+            ' once, near the end, instead.
+            StatusUpdateQueued = True
             ' Each row behaves as a radio group across columns 1 to 3. The clicked cell is checked
             ' and every other checked cell in that row is cleared.
             If mouseCol >= 1 And mouseCol <= 3 And mouseRow > 0 Then

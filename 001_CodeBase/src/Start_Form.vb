@@ -1118,11 +1118,11 @@ Friend Class Start_Form
         FileOpen(lngFileHandle, OldINIPath, OpenMode.Input, OpenAccess.Default, OpenShare.Shared)
         strINISectionString = "[WORKSPACE PREFERENCES]"
         LoadHeadingData(lngFileHandle, strINISectionString, lngSectionLen)
+        FileClose(lngFileHandle)
         If lngSectionLen > 0 Then
             strINISectionString = "ShowNameNumber"
             'Returning output
             GetInputLine(strINISectionString, lngParamID, strParamValue, strParamName)
-            FileClose(lngFileHandle)
             ' A positive ID is treated as "key found". Otherwise the method returns and leaves the
             ' current label preferences unchanged.
             If lngParamID > 0 Then
@@ -1131,7 +1131,6 @@ Friend Class Start_Form
                 Return
             End If
         Else
-            FileClose(lngFileHandle)
             Return
         End If
 
