@@ -178,15 +178,7 @@ Partial Friend Class TransferEPA_Form
                     ' Inside diameter is converted to feet and then to inches; for example, 0.5 ft
                     ' gives 6.0.
                     Dim diameter As Double = Math.Round(PIPE.ID * Convert_To_Feet(PIPE.IDUnits) * 12, 4)
-                    Dim roughness As Double
-                    ' Absolute roughness is a length and is written in millifeet, the unit EPANET
-                    ' reads for D-W in US units. A Hazen-Williams coefficient has no unit and is
-                    ' passed unchanged.
-                    If PIPE.RoughnessType = frictionModels.frictionAbsolute Then
-                        roughness = Math.Round(PIPE.Roughness * Convert_To_Feet(PIPE.RoughnessUnits) * 1000, 4)
-                    Else
-                        roughness = PIPE.Roughness
-                    End If
+                    Dim roughness As Double = EPARoughness(PIPE)
                     Dim loss As Double = PIPE.Losses
 
                     'Don't export the pipe if it is being exported as a bookend
@@ -348,8 +340,7 @@ Partial Friend Class TransferEPA_Form
                         ' A check valve is written as a 1 ft pipe with CV status. Its diameter and
                         ' roughness are taken from the upstream pipe.
                         Dim diameter As Double = Math.Round(PipeObj(JUNCTION.GetUpstreamPipeIndex).ID * Convert_To_Feet(PipeObj(JUNCTION.GetUpstreamPipeIndex).IDUnits) * 12, 2)
-                        Dim roughness As Double = PipeObj(JUNCTION.GetUpstreamPipeIndex).Roughness
-                        If PipeObj(JUNCTION.GetUpstreamPipeIndex).RoughnessType = frictionModels.frictionAbsolute Then roughness = Math.Round(roughness * Convert_To_Feet(PipeObj(JUNCTION.GetUpstreamPipeIndex).RoughnessUnits) * 1000, 4)
+                        Dim roughness As Double = EPARoughness(PipeObj(JUNCTION.GetUpstreamPipeIndex))
                         Dim loss As Double = JUNCTION.JCheckValve.LossValueUser
 
                         If JctObj(PipeObj(JUNCTION.GetDownstreamPipeIndex).DownstreamJctIndex).Name = "Bookend(downstream)" Then
@@ -523,6 +514,17 @@ Partial Friend Class TransferEPA_Form
         End Try
 
     End Sub
+
+    ''' <summary>
+    ''' Absolute roughness is a length and is written in millifeet, the unit EPANET reads for D-W
+    ''' in US units. A Hazen-Williams coefficient has no unit and is passed unchanged.
+    ''' </summary>
+    Private Function EPARoughness(ByVal Pipe As CPipe) As Double
+        If Pipe.RoughnessType = frictionModels.frictionAbsolute Then
+            Return Math.Round(Pipe.Roughness * Convert_To_Feet(Pipe.RoughnessUnits) * 1000, 4)
+        End If
+        Return Pipe.Roughness
+    End Function
 #End Region
 #Region "Protected Subroutines And Functions"
     ''' <summary>
