@@ -189,7 +189,7 @@ Partial Friend Class OutputPreferenceForm
         Dim d As New Dictionary(Of Integer, Color)
         ' An empty dictionary makes every row, not counting the header, get a fresh automatic
         ' color, starting with white in row 1.
-        If Me.GRD_ScenarioColors.Rows > 1 Then DetermineAutoColors(d, Me.GRD_ScenarioColors.Rows - 1)
+        DetermineAutoColors(d, Me.GRD_ScenarioColors.Rows - 1)
     End Sub
 
     Private Sub BTN_ClearColors_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BTN_ClearColors.Click
@@ -288,15 +288,14 @@ Partial Friend Class OutputPreferenceForm
                 newcolors.Clear()
                 newcolors = Nothing
             End If
-            ' With nothing selected, all rows have been removed and no colors are assigned.
-            If ScenarioMgr.NumberOfSelectedScenarios > 0 Then
-                DetermineAutoColors(colors, ScenarioMgr.NumberOfSelectedScenarios)
-            End If
+            DetermineAutoColors(colors, ScenarioMgr.NumberOfSelectedScenarios)
             .Select(0, 0)
         End With
         SizeMultiScenColorGrid()
     End Sub
     Private Sub DetermineAutoColors(ByVal AutoColorDictionary As Dictionary(Of Integer, Color), ByVal NumScenariosSelected As Integer)
+        ' With nothing selected, all rows have been removed and no colors are assigned.
+        If NumScenariosSelected <= 0 Then Exit Sub
         Dim CurrentColor As AFTHSLColor = Color.FromArgb(255, 255, 255, 255)
         Dim MinimumHueDifference As Decimal = 38
         Dim MinimumSaturationDifference As Decimal = 33
