@@ -1,4 +1,0 @@
-Partial Friend Class OrificeForm
-    Inherits System.Windows.Forms.Form
-
-End Class
