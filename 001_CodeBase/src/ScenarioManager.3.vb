@@ -1,7 +1,0 @@
-Partial Friend Class ScenarioManager
-    '
-    '
-    '
-    '
-    '
-End Class
