@@ -454,7 +454,7 @@ Public Class OutputSummaryTests
         Assert.Equal("Open", State())
     End Sub
 
-    ' Valves held closed (issue 118 item 2): J1 (30 psia) feeds a pressure sustaining valve J2 set
+    ' Valves held closed: J1 (30 psia) feeds a pressure sustaining valve J2 set
     ' at 31 psia static, whose inlet can't reach the set point, so it fails closed by its default
     ' action; J3 (20 psia, its table to 25 psia at 4 s) lies under the 30 psia set pressure of the
     ' relief valve J4 before J5 (14.7 psia). Both K 2 (a PSV's fully open K), air at 68 deg. F. No
