@@ -562,7 +562,7 @@ Partial Module SolveMod
                             Else
                                 Hc = Ff / 8 * (Re - 1000) * Pr / (1 + 12.7 * Math.Sqrt(Ff / 8) * (Pr ^ (2 / 3) - 1))
                             End If
-                            Hc = Hc * Kc * 3600 / D
+                            Hc = Hc * Kc * HR_TO_SEC / D
                         End If
                         If Hc > 0 Then R(1) = 1 / (Hc * Math.PI * D * AreaRatio(.HTResistance(1).HTAreaRatio))
                     End If
@@ -579,15 +579,15 @@ Partial Module SolveMod
                         End With
                     Next i
                     If .HTResistance(6).Applied And .AmbientConvectionCoef > 0 Then R(6) = 1 / (.AmbientConvectionCoef * 2 * Math.PI * Rad * AreaRatio(.HTResistance(6).HTAreaRatio))
-                    If R.Sum() > 0 Then C.UA = 1 / (R.Sum() * 3600)
+                    If R.Sum() > 0 Then C.UA = 1 / (R.Sum() * HR_TO_SEC)
                     If Station = 1 Then
                         S.HConv = Hc
-                        S.UTot = C.UA * 3600 / (Math.PI * D)
+                        S.UTot = C.UA * HR_TO_SEC / (Math.PI * D)
                     End If
                     If Layers Then
                         'from the gas out, each layer's temperature rises by the heat through it times its resistance
                         If S.TLayer Is Nothing Then ReDim S.TLayer(6, 2)
-                        Q = C.UA * (C.TAmb - T0) * 3600
+                        Q = C.UA * (C.TAmb - T0) * HR_TO_SEC
                         S.TLayer(0, Station) = T0
                         For i As Integer = 1 To 6
                             S.TLayer(i, Station) = S.TLayer(i - 1, Station) + Q * R(i)
