@@ -644,7 +644,7 @@ Module SolveMod
                         End With
                     End If
                     If Res(2) <= 0 Then
-                        Dim TK As Double = T / 1.8
+                        Dim TK As Double = T / K_TO_R
                         If TK <= 0 Then TK = 288.15
                         Res(2) = FluidMuRef * (TK / 273.15) ^ 1.5 * (273.15 + FluidSutherlandS) / (TK + FluidSutherlandS) * 0.671969
                     End If
