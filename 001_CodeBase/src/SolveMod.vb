@@ -1523,7 +1523,7 @@ Module SolveMod
                     Return (K1 / Math.Max(Re, 1) + Ki * (1 + Kd / (D * 12) ^ 0.3)) * Dyn
                 End If
                 'equivalent length in feet (the metric table's in meters)
-                X = .LossValueUser2 * If(SystemData.AltLossFactorMethod = alternateLossMethodEnum.alternateLossMethodEquivLength_Metric, 3.28084, 1)
+                X = .LossValueUser2 * If(SystemData.AltLossFactorMethod = alternateLossMethodEnum.alternateLossMethodEquivLength_Metric, M_TO_FT, 1)
                 Return FrictionFactor(Re, 0) * X / D * Dyn
             End With
         End If
