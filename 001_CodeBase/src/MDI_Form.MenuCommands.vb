@@ -2,7 +2,7 @@ Option Strict Off
 Option Explicit On
 
 ''' <summary>
-''' The menu handlers. Command_Click (MDIMenusTools.8.vb) calls one MNU_ handler per command; each
+''' The menu handlers. Command_Click (MDIMenusTools.CommandClick.vb) calls one MNU_ handler per command; each
 ''' runs the routine or opens the form of that job.
 ''' </summary>
 Partial Public Class MDI_Form
