@@ -163,7 +163,7 @@ Partial Friend Class GraphDataForm
     End Sub
 
     'UPGRADE_WARNING: Event cmb_Generation.SelectedIndexChanged may fire when form is initialized. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="88B12AE1-6DE0-48A0-86F1-60C0686C026A"'
-    Private Sub ComboBox4_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmb_PvSGenerationMethod.SelectedIndexChanged
+    Private Sub cmb_PvSGenerationMethod_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmb_PvSGenerationMethod.SelectedIndexChanged
         ValidateMe()
     End Sub
     'UPGRADE_WARNING: Event chk_ShowCompositePumpCurves.CheckStateChanged may fire when form is initialized. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="88B12AE1-6DE0-48A0-86F1-60C0686C026A"'

@@ -396,11 +396,11 @@ Partial Friend Class GraphDataForm
 
         GetForceTooltip = s2
     End Function
-    Private Sub AftCheckedListBox1_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles chklst_Forces.MouseLeave
+    Private Sub chklst_Forces_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles chklst_Forces.MouseLeave
         tip.Hide()
         lasttip = ""
     End Sub
-    Private Sub CheckedListBox1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles chklst_Forces.MouseMove
+    Private Sub chklst_Forces_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles chklst_Forces.MouseMove
 
         Dim index As Integer = chklst_Forces.IndexFromPoint(e.Location)
         If index > -1 Then
@@ -418,7 +418,7 @@ Partial Friend Class GraphDataForm
         End If
     End Sub
 
-    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_ForcesDetails.Click
+    Private Sub btn_ForcesDetails_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_ForcesDetails.Click
         'create a new form add all the controls on it
         If frmF Is Nothing Then frmF = New Form
         frmF.Padding = New Padding(1)
@@ -493,7 +493,7 @@ Partial Friend Class GraphDataForm
         Next
 
     End Sub
-    Private Sub AftCheckedListBox1_ItemCheck(ByVal sender As Object, ByVal e As System.Windows.Forms.ItemCheckEventArgs) Handles chklst_Forces.ItemCheck
+    Private Sub chklst_Forces_ItemCheck(ByVal sender As Object, ByVal e As System.Windows.Forms.ItemCheckEventArgs) Handles chklst_Forces.ItemCheck
 
         'Don't call Itemcheck to prevent recursion
         If e.NewValue = CheckState.Checked Then
@@ -506,16 +506,16 @@ Partial Friend Class GraphDataForm
 
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_ForcesAll.Click
+    Private Sub btn_ForcesAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_ForcesAll.Click
         ' These handlers are called with Nothing for sender and e, so they must not use either.
         BTN_SelectGridPair_All_Click(Nothing, Nothing)
     End Sub
 
-    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_ForcesNone.Click
+    Private Sub btn_ForcesNone_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_ForcesNone.Click
         BTN_SelectGridPair_None_Click(Nothing, Nothing)
     End Sub
 
-    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_ForcesInvert.Click
+    Private Sub btn_ForcesInvert_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_ForcesInvert.Click
         BTN_SelectGridPair_Invert_Click(Nothing, Nothing)
     End Sub
 

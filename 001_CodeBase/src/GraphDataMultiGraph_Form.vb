@@ -1066,7 +1066,7 @@ Friend Class GraphDataMultiGraph_Form
         End If
     End Sub
 
-    Private Sub btnY1_Click(sender As Object, e As EventArgs) Handles btnPrimarySecondary.Click
+    Private Sub btnPrimarySecondary_Click(sender As Object, e As EventArgs) Handles btnPrimarySecondary.Click
         If btnPrimarySecondary.Text = "Make Primary" Then
             MakePrimary()
         Else

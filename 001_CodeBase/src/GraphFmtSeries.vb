@@ -123,11 +123,11 @@ Public Class GraphFmtSeries
 
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
+    Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         Me.Close()
     End Sub
 
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPalette.Click
+    Private Sub btnPalette_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPalette.Click
 
         ' pnlPalette is moved out of this form into a new modal form on every click.
         frmPallete = New Form
@@ -300,7 +300,7 @@ Public Class GraphFmtSeries
 
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancelPalette.Click
+    Private Sub btnCancelPalette_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancelPalette.Click
         frmPallete.Close()
 
         ' Undoes only the colors applied by the palette; other row edits remain.

@@ -298,7 +298,7 @@ Friend Class GraphFmtUC
         RaiseEvent PropertyChanged(tbLineThick)
     End Sub
 
-    Private Sub AftComboBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbShapeStyle.SelectedIndexChanged
+    Private Sub cmbShapeStyle_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbShapeStyle.SelectedIndexChanged
         If Loaded = False Then Exit Sub
         SetSeriesFromControls()
         RaiseEvent PropertyChanged(cmbShapeStyle)

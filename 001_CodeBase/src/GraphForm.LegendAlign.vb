@@ -8,7 +8,7 @@ Partial Class GraphForm
 
     ''' <summary>
     ''' Shows the chart's current legend position on the nine alignment buttons; the encoding must
-    ''' match the one AftContentAlign1_ValueChanged reads back.
+    ''' match the one LegendAlign_ValueChanged reads back.
     ''' </summary>
     Public Function LegendSetAlignValue() As ContentAlignment
         Dim align As ContentAlignment
@@ -166,7 +166,7 @@ Partial Class GraphForm
     ''' <summary>
     ''' Turns the clicked button's value into legend alignment, the reverse of LegendSetAlignValue.
     ''' </summary>
-    Private Sub AftContentAlign1_ValueChanged(ByVal o As AFTContentAlign) Handles caMC.ValueChanged, caMR.ValueChanged, caML.ValueChanged, caTC.ValueChanged, caBC.ValueChanged, caBR.ValueChanged, caBL.ValueChanged, caTR.ValueChanged, caTL.ValueChanged
+    Private Sub LegendAlign_ValueChanged(ByVal o As AFTContentAlign) Handles caMC.ValueChanged, caMR.ValueChanged, caML.ValueChanged, caTC.ValueChanged, caBC.ValueChanged, caBR.ValueChanged, caBL.ValueChanged, caTR.ValueChanged, caTL.ValueChanged
         ' Read before clearing, because LegendClearAlignValues sets this button to -1 as well.
         Dim align As ContentAlignment = o.Value
         LegendClearAlignValues()

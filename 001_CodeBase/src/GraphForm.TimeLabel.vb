@@ -300,7 +300,7 @@ Partial Friend Class GraphForm
     Private Sub lblAnimation_LocationChanged(sender As Object, e As EventArgs) Handles lblAnimation.LocationChanged
     End Sub
 
-    Private Sub Form1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lblAnimation.MouseDown
+    Private Sub lblAnimation_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lblAnimation.MouseDown
         If e.Button = System.Windows.Forms.MouseButtons.Left Then
             drag = True
             ' Offsets within the label at press time. Each move shifts the label by the change.
@@ -313,7 +313,7 @@ Partial Friend Class GraphForm
         End If
     End Sub
 
-    Private Sub Form1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lblAnimation.MouseMove
+    Private Sub lblAnimation_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lblAnimation.MouseMove
         If drag Then
             lblAnimation.Left = lblAnimation.Left + e.X - mousex
             lblAnimation.Top = lblAnimation.Top + e.Y - mousey
@@ -322,7 +322,7 @@ Partial Friend Class GraphForm
         End If
     End Sub
 
-    Private Sub Form1_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lblAnimation.MouseUp
+    Private Sub lblAnimation_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lblAnimation.MouseUp
         drag = False
         ' Settings are saved only when the label was actually dragged. ResizeMe runs on every
         ' release.

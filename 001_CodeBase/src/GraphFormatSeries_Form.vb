@@ -112,13 +112,13 @@ Friend Class GraphFormatSeries_Form
         pnlLines.Visible = True
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
+    Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         Me.Close()
     End Sub
 
     Dim frmPallete As Form
 
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPalette.Click
+    Private Sub btnPalette_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPalette.Click
 
         frmPallete = New System.Windows.Forms.Form
         frmPallete.FormBorderStyle = FormBorderStyle.FixedToolWindow
@@ -273,7 +273,7 @@ Friend Class GraphFormatSeries_Form
 
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancelPalette.Click
+    Private Sub btnCancelPalette_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancelPalette.Click
         frmPallete.Close()
         Dim ctrl As GraphFormat_UC
         Dim I As Integer

@@ -80,7 +80,7 @@ Public Class GuideDirectionBubble
 
         Me.Invalidate()
     End Sub
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles label3.Click
+    Private Sub label3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles label3.Click
         ' Hide rather than close, so the same instance can be shown again through ShowTip.
         Me.Hide()
         If FormGraphGuide.Visible Then

@@ -212,7 +212,7 @@ Friend Class IconForm
         LoadIcons()
     End Sub
 
-    Private Sub AftColorPicker1_ColorChanged(ByVal sender As Object, ByVal e As EventArgs) Handles tbColor.ColorChanged
+    Private Sub tbColor_ColorChanged(ByVal sender As Object, ByVal e As EventArgs) Handles tbColor.ColorChanged
         Try
             IconColor = tbColor.Color
             If mLoadOK = True Then LoadIcons()
@@ -271,21 +271,21 @@ Friend Class IconForm
 
     End Sub
 
-    Private Sub ToolStripButton39_Click(sender As Object, e As EventArgs) Handles tbc1.Click
+    Private Sub tbc1_Click(sender As Object, e As EventArgs) Handles tbc1.Click
         ' IconColor is assigned only in the ColorChanged handler, so this reload draws with
         ' whatever value that handler stored.
         Me.tbColor.Color = CType(sender, ToolStripButton).BackColor
         LoadIcons()
     End Sub
-    Private Sub ToolStripButton38_Click(sender As Object, e As EventArgs) Handles tbc2.Click
+    Private Sub tbc2_Click(sender As Object, e As EventArgs) Handles tbc2.Click
         Me.tbColor.Color = CType(sender, ToolStripButton).BackColor
         LoadIcons()
     End Sub
-    Private Sub ToolStripButton37_Click(sender As Object, e As EventArgs) Handles tbc3.Click
+    Private Sub tbc3_Click(sender As Object, e As EventArgs) Handles tbc3.Click
         Me.tbColor.Color = CType(sender, ToolStripButton).BackColor
         LoadIcons()
     End Sub
-    Private Sub ToolStripButton42_Click(sender As Object, e As EventArgs) Handles tbc4.Click
+    Private Sub tbc4_Click(sender As Object, e As EventArgs) Handles tbc4.Click
         Me.tbColor.Color = CType(sender, ToolStripButton).BackColor
         LoadIcons()
     End Sub
@@ -293,15 +293,15 @@ Friend Class IconForm
         Me.tbColor.Color = CType(sender, ToolStripButton).BackColor
         LoadIcons()
     End Sub
-    Private Sub ToolStripButton40_Click(sender As Object, e As EventArgs) Handles tbc6.Click
+    Private Sub tbc6_Click(sender As Object, e As EventArgs) Handles tbc6.Click
         Me.tbColor.Color = CType(sender, ToolStripButton).BackColor
         LoadIcons()
     End Sub
-    Private Sub ToolStripButton41_Click(sender As Object, e As EventArgs) Handles tbc7.Click
+    Private Sub tbc7_Click(sender As Object, e As EventArgs) Handles tbc7.Click
         Me.tbColor.Color = CType(sender, ToolStripButton).BackColor
         LoadIcons()
     End Sub
-    Private Sub ToolStripButton43_Click(sender As Object, e As EventArgs) Handles tbc8.Click
+    Private Sub tbc8_Click(sender As Object, e As EventArgs) Handles tbc8.Click
         Me.tbColor.Color = CType(sender, ToolStripButton).BackColor
         LoadIcons()
     End Sub
@@ -314,7 +314,7 @@ Friend Class IconForm
 
     End Sub
 
-    Private Sub ToolStripButton46_Click(sender As Object, e As EventArgs) Handles tbCur.Click
+    Private Sub tbCur_Click(sender As Object, e As EventArgs) Handles tbCur.Click
         Dim mIdx As Integer = -1
         ' Loads the UserDefault values from ToolboxData. LoadIcons then checks the stored icon, or
         ' the first button if that icon is not in the strip.
@@ -324,7 +324,7 @@ Friend Class IconForm
         Me.LoadIcons()
     End Sub
 
-    Private Sub ToolStripButton45_Click(sender As Object, e As EventArgs) Handles tbDefault.Click
+    Private Sub tbDefault_Click(sender As Object, e As EventArgs) Handles tbDefault.Click
         Dim mIdx As Integer = -1
         ' Loads the RevertDefault values from ToolboxData, even though this button is captioned
         ' "User Default".
@@ -334,7 +334,7 @@ Friend Class IconForm
         Me.LoadIcons()
     End Sub
 
-    Private Sub ToolStripButton44_Click(sender As Object, e As EventArgs) Handles tbApp.Click
+    Private Sub tbApp_Click(sender As Object, e As EventArgs) Handles tbApp.Click
         Dim mIdx As Integer = -1
         ' Loads the AFTDefault values from ToolboxData.
         Me.IconIdx = COMPDATA.ToolboxData(Me.IconJctType).AFTDefaultIcon
@@ -347,11 +347,11 @@ Friend Class IconForm
 
     End Sub
 
-    Private Sub GoColorControl1_Load(sender As Object, e As EventArgs) Handles tbColor.Load
+    Private Sub tbColor_Load(sender As Object, e As EventArgs) Handles tbColor.Load
 
     End Sub
 
-    Private Sub ToolStripButton2_Click(sender As Object, e As EventArgs) Handles tbColorPick.Click
+    Private Sub tbColorPick_Click(sender As Object, e As EventArgs) Handles tbColorPick.Click
         ' The checked state is toggled here in code. The picker's visibility follows it, and the
         ' form is then resized.
         tbColorPick.Checked = Not tbColorPick.Checked

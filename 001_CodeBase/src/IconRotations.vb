@@ -107,7 +107,7 @@ Public Class IconRotations
         ToolStrip1.Invalidate()
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bFont.Click
+    Private Sub bFont_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bFont.Click
         Dim f As FontDialog = New FontDialog
         f.Font = bFont.Font
         f.AllowVectorFonts = False

@@ -16,7 +16,7 @@ Friend Class MDIControlsGraph_UC
         Me.Splitter1.BackColor = FORMMDI.MDIBackColorLight
     End Sub
 
-    Private Sub GroupControl1_CustomButtonClick(sender As Object, e As DevExpress.XtraBars.Docking2010.BaseButtonEventArgs) Handles gp1.CustomButtonClick
+    Private Sub gp1_CustomButtonClick(sender As Object, e As DevExpress.XtraBars.Docking2010.BaseButtonEventArgs) Handles gp1.CustomButtonClick
         If e.Button.Properties.Tag = "Fly" Then
             ' The group caption doubles as the mode flag: exactly "Formatting" means the flyout is
             ' open. The resize handler tests the same string, so any caption change must be made

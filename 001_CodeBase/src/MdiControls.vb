@@ -190,7 +190,7 @@ Public Class MDIControls
         SetFormStyles(FormOverview, 0)
     End Sub
 
-    Private Sub RibbonToggleButton1_click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbModuleSelect.Click
+    Private Sub rbModuleSelect_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbModuleSelect.Click
         ' Screen position of the module button, so the menu opens at the button.
         Dim pt As System.Drawing.Point = FORMMDIControls.SBR1.PointToScreen(FORMMDIControls.SBR1.GetItemBounds(FORMMDIControls.rbModuleSelect).Location)
 

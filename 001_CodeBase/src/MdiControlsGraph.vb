@@ -16,7 +16,7 @@ Public Class MdiControlsGraph
         End If
     End Sub
 
-    Private Sub GroupControl1_CustomButtonClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.Docking2010.BaseButtonEventArgs) Handles gp1.CustomButtonClick
+    Private Sub gp1_CustomButtonClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.Docking2010.BaseButtonEventArgs) Handles gp1.CustomButtonClick
         ' "Fly" is the Tag given to the header button in the designer; clicks on any other header
         ' button are ignored.
         If e.Button.Properties.Tag = "Fly" Then

@@ -28,11 +28,11 @@ Friend Class PopupDisplayForm
 		End If
 	End Sub
 	
-	Private Sub Label1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblDesc.Click
+	Private Sub lblDesc_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblDesc.Click
 		Me.Close()
 	End Sub
 	
-	Private Sub Label2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblTitle.Click
+	Private Sub lblTitle_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblTitle.Click
 		Me.Close()
 	End Sub
 End Class

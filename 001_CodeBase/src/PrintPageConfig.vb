@@ -75,7 +75,7 @@ Public Class PrintPageConfig
     Friend Property MarginLeft As Integer
     Friend Property MarginRight As Integer
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdColor.Click
+    Private Sub cmdColor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdColor.Click
         'color dialog
         Dim Dialog1 As New System.Windows.Forms.ColorDialog
         Dialog1.Color = config.LineColor
@@ -193,7 +193,7 @@ Public Class PrintPageConfig
     ''' FontDialog.ShowDialog can throw for some fonts. The catch puts back the font in use before
     ''' and redraws.
     ''' </summary>
-    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdFont.Click
+    Private Sub cmdFont_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdFont.Click
         Dim dlg1 As New FontDialog
         dlg1.Font = config.BoxFont
         Dim oldFont As Font = config.BoxFont
@@ -214,7 +214,7 @@ Public Class PrintPageConfig
         End Try
     End Sub
 
-    Private Sub TrackBar2_Scroll(ByVal sender As Object, ByVal e As System.EventArgs) Handles tbBoxHeight.ValueChanged
+    Private Sub tbBoxHeight_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles tbBoxHeight.ValueChanged
         If Loaded = False Then Exit Sub
         config.BoxHeight = tbBoxHeight.Value
         lblBoxHeight.Text = tbBoxHeight.Value
@@ -242,20 +242,20 @@ Public Class PrintPageConfig
     ''' <summary>
     ''' Not gated by Loaded, so Load's assignment of txtImage.Text also writes config.ImagePath.
     ''' </summary>
-    Private Sub TextBox1_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtImage.TextChanged
+    Private Sub txtImage_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtImage.TextChanged
         config.ImagePath = txtImage.Text
         BottomPanel.Refresh()
         AlignButton()
     End Sub
 
-    Private Sub CheckBox1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkStretch.CheckedChanged
+    Private Sub chkStretch_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkStretch.CheckedChanged
         If Loaded = False Then Exit Sub
         If chkStretch.Checked Then config.StretchImage = True Else config.StretchImage = False
         BottomPanel.Refresh()
         AlignButton()
     End Sub
 
-    Private Sub TextBox2_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtMidText.TextChanged
+    Private Sub txtMidText_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtMidText.TextChanged
         config.BoxMiddleText = txtMidText.Text
         BottomPanel.Refresh()
         AlignButton()

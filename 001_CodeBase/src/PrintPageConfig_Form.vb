@@ -109,7 +109,7 @@ Friend Class PrintPageConfig_Form
 
 #Region " General Control Events "
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdColor.Click
+    Private Sub cmdColor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdColor.Click
         Dim ColorDialog As New System.Windows.Forms.ColorDialog
         ColorDialog.Color = config.LineColor
 
@@ -214,7 +214,7 @@ Friend Class PrintPageConfig_Form
         AlignButton()
     End Sub
 
-    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdFont.Click
+    Private Sub cmdFont_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdFont.Click
         Dim FontDialog As New System.Windows.Forms.FontDialog
         FontDialog.Font = config.BoxFont
         Dim OldFont As Font = config.BoxFont
@@ -235,7 +235,7 @@ Friend Class PrintPageConfig_Form
         End Try
     End Sub
 
-    Private Sub TrackBar2_Scroll(ByVal sender As Object, ByVal e As System.EventArgs) Handles tbBoxHeight.ValueChanged
+    Private Sub tbBoxHeight_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles tbBoxHeight.ValueChanged
         If Loaded = False Then Return
         config.BoxHeight = tbBoxHeight.Value
         lblBoxHeight.Text = CStr(tbBoxHeight.Value)
@@ -256,7 +256,7 @@ Friend Class PrintPageConfig_Form
         AlignButton()
     End Sub
 
-    Private Sub TextBox1_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtImage.TextChanged
+    Private Sub txtImage_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtImage.TextChanged
         ' This is the only place ImagePath is set from the text box. Browse, Remove and Load all
         ' reach config through this handler.
         config.ImagePath = txtImage.Text
@@ -264,7 +264,7 @@ Friend Class PrintPageConfig_Form
         AlignButton()
     End Sub
 
-    Private Sub CheckBox1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkStretch.CheckedChanged
+    Private Sub chkStretch_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkStretch.CheckedChanged
         If Loaded = False Then Return
         If chkStretch.Checked = True Then
             config.StretchImage = True
@@ -275,7 +275,7 @@ Friend Class PrintPageConfig_Form
         AlignButton()
     End Sub
 
-    Private Sub TextBox2_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtMidText.TextChanged
+    Private Sub txtMidText_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtMidText.TextChanged
         config.BoxMiddleText = txtMidText.Text
         BottomPanel.Refresh()
         AlignButton()

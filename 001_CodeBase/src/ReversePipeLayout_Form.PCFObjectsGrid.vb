@@ -386,13 +386,13 @@ Partial Class TransferPipeLayout_Form
 
     End Sub
 
-    Private Sub NavBarControl1_GroupCollapsed(sender As Object, e As NavBarGroupEventArgs) Handles NVB_Status.GroupCollapsed
+    Private Sub NVB_Status_GroupCollapsed(sender As Object, e As NavBarGroupEventArgs) Handles NVB_Status.GroupCollapsed
         ' Ignores events caused by this form's own height changes.
         If SuppressNavGroupResize Then Exit Sub
         SetStatusGroupHeights()
     End Sub
 
-    Private Sub NavBarControl1_GroupExpanded(sender As Object, e As NavBarGroupEventArgs) Handles NVB_Status.GroupExpanded
+    Private Sub NVB_Status_GroupExpanded(sender As Object, e As NavBarGroupEventArgs) Handles NVB_Status.GroupExpanded
         If SuppressNavGroupResize Then Exit Sub
         SetStatusGroupHeights()
     End Sub

@@ -176,7 +176,7 @@ Partial Friend Class SizingObjective_UC
 
 #Region " ANS Stuff "
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTN_TurnOnANS.Click
+    Private Sub BTN_TurnOnANS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTN_TurnOnANS.Click
 
         FORMMenus.MNU_Analysis_ApsAns(3)
         FORMSizingPanel.ReloadActiveSizingPanel(SizingConfigPanel_Form.WorkspaceSizingChangeEnum.workspaceSizingGotFocus)

@@ -604,7 +604,7 @@ Partial Friend Class WorkspaceForm
 
     End Sub
 
-    Friend Sub TextBox1_Keydown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtZoom.KeyDown
+    Friend Sub txtZoom_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtZoom.KeyDown
         If e.KeyCode = Keys.Enter Then
             ' "150%" becomes 150 and a scale of 1.5. Abs turns "-50" into 50, and CInt rounds a
             ' fraction to a whole percent.

@@ -215,7 +215,7 @@ Partial Public Class Workspace_Layers_PipeJunction_UC
         End If
     End Sub
 
-    Private Sub ColorEdit2_CustomDisplayText(ByVal sender As Object, ByVal e As DevExpress.XtraEditors.Controls.CustomDisplayTextEventArgs) Handles clr_PipeColorHeader.CustomDisplayText
+    Private Sub clr_PipeColorHeader_CustomDisplayText(ByVal sender As Object, ByVal e As DevExpress.XtraEditors.Controls.CustomDisplayTextEventArgs) Handles clr_PipeColorHeader.CustomDisplayText
         e.DisplayText = ""
     End Sub
 
