@@ -16,7 +16,7 @@ Partial Friend Class PumpForm
         ' Only in EXE_Mode, any failing statement in this handler is skipped rather than raised.
         If EXE_Mode Then On Error Resume Next : 'Playing it safe
         'Change highlighting
-        If KeyCode = 113 Then
+        If KeyCode = Keys.F2 Then
             ' Not on an Integer flips 0 to -1 and -1 to 0, so the toggle holds only while
             ' HighlightOn stays 0 or -1; a value of 1 would become -2.
             HighlightOn = Not HighlightOn
@@ -124,7 +124,7 @@ Partial Friend Class PumpForm
             If eventArgs.Modifiers = Keys.Control And eventArgs.KeyCode = Keys.K Then Exit Sub
             ' F5 jumps to another junction only when more than one exists and this form was not
             ' opened in the no-jump usage.
-            If KeyCode = 116 And MaxJctIndex > 1 And FormUsage <> specwinUsageEnum.specwinUsageNormalNoJump Then
+            If KeyCode = Keys.F5 And MaxJctIndex > 1 And FormUsage <> specwinUsageEnum.specwinUsageNormalNoJump Then
                 Select Case eventArgs.Modifiers
                     ' Control passes the current index negated, Shift sets the second argument,
                     ' and Control+Shift does both.
@@ -137,7 +137,7 @@ Partial Friend Class PumpForm
                 ' share one path.
                 BTN_Jump_Click(BTN_Jump, New System.EventArgs())
                 KeyCode = 0
-            ElseIf KeyCode = 112 Then
+            ElseIf KeyCode = Keys.F1 Then
                 BTN_Help_Click(BTN_Help, New System.EventArgs())
                 KeyCode = 0
             End If

@@ -276,9 +276,9 @@ Partial Friend Class ScenarioManager
         Dim ConvertCase1 As Boolean = (OrigFileAppNum = appNumbers.appNumberArrow)
         ' The fluid pass runs when the file's app number equals the running app's, or for the two
         ' cross-app pairs tested here: an Arrow file in app 20, or an XStream file in app 6.
-        Dim ConvertCase2 As Boolean = ConvertCase1 And GetAppNumber("") = 20
+        Dim ConvertCase2 As Boolean = ConvertCase1 And GetAppNumber("") = appNumbers.appNumberXStream
         Dim ConvertCase3 As Boolean = (OrigFileAppNum = appNumbers.appNumberXStream)
-        Dim ConvertCase4 As Boolean = ConvertCase3 And GetAppNumber("") = 6
+        Dim ConvertCase4 As Boolean = ConvertCase3 And GetAppNumber("") = appNumbers.appNumberArrow
         Dim ConvertCase5 As Boolean = (OrigFileAppNum = GetAppNumber(""))
         Dim ConvertCaseGeneric = ConvertCase2 Or ConvertCase4 Or ConvertCase5
 

@@ -29,7 +29,7 @@ Partial Public Class Workspace_Layers_UC
         tn.SetValue(cl_LayerID, -1)
         tn.SetValue(cl_Layer, "Color Maps")
         ' The node text and the row's LayerName must use the same label for the same app numbers.
-        If GetAppNumber("") = 9 Or GetAppNumber("") = 20 Then tn.SetValue(cl_Layer, "Color Maps/Animations")
+        If GetAppNumber("") = appNumbers.appNumberImpulse Or GetAppNumber("") = appNumbers.appNumberXStream Then tn.SetValue(cl_Layer, "Color Maps/Animations")
         tn.SetValue(cl_LayerCategory, 1)
         tn.SetValue(cl_LayerSort, 0)
         tn.ImageIndex = -1
@@ -41,7 +41,7 @@ Partial Public Class Workspace_Layers_UC
         Dim ht As Workspace_Layers_DS.LayerRow = WorkspaceLayersDSTemp.Layer.NewLayerRow()
         ht.LayerID = -1
         ht.LayerName = "Color Maps"
-        If GetAppNumber("") = 9 Or GetAppNumber("") = 20 Then ht.LayerName = "Color Maps/Animations"
+        If GetAppNumber("") = appNumbers.appNumberImpulse Or GetAppNumber("") = appNumbers.appNumberXStream Then ht.LayerName = "Color Maps/Animations"
         ht.LayerCategory = 1
         tn.Tag = ht
 
@@ -71,7 +71,7 @@ Partial Public Class Workspace_Layers_UC
         DescrString = "Layers are mutually exclusive with other layers of this category – as only one can be shown at a time. These layers are always the top-most and apply their settings to all pipes and junctions shown on the Workspace."
         ' App numbers 1 and 6 get the "Color Map" wording, and all others get "Color
         ' Map/Animation".
-        If GetAppNumber("") = 1 Or GetAppNumber("") = 6 Then
+        If GetAppNumber("") = appNumbers.appNumberFathom Or GetAppNumber("") = appNumbers.appNumberArrow Then
             DescrTitle = "Color Map Layers"
             DescrString = "Color Map " & DescrString
         Else

@@ -21,7 +21,7 @@ Partial Public Class Workspace_Layers_UC
 
         ' Or does not short-circuit, so GetAppNumber runs twice. For all other values the menu
         ' entry keeps its existing caption.
-        If GetAppNumber("") = 9 Or GetAppNumber("") = 20 Then
+        If GetAppNumber("") = appNumbers.appNumberImpulse Or GetAppNumber("") = appNumbers.appNumberXStream Then
             bbNewColorMapAnimation.Caption = "Color Map/Animation"
         End If
         ' With tab headers hidden, the user cannot switch pages, so the page shown depends only on

@@ -139,28 +139,28 @@ ErrTrapExitPath:
             If T <= TMIN Then
                 ' The limit is multiplied by 1.8 for degrees Rankine, so T and the temperature
                 ' limits are held in kelvin.
-                ErrorMessage = "Temperature is below minimum of " & CStr(TMIN * 1.8) & " Deg. R."
+                ErrorMessage = "Temperature is below minimum of " & CStr(TMIN * K_TO_R) & " Deg. R."
             ElseIf T > TC Then
-                ErrorMessage = "Temperature is above maximum of " & CStr(TC * 1.8) & " Deg. R."
+                ErrorMessage = "Temperature is above maximum of " & CStr(TC * K_TO_R) & " Deg. R."
             End If
         Else
             If T <= TMIN Then
-                ErrorMessage = "Temperature is below minimum of " & CStr(TMIN * 1.8) & " Deg. R."
+                ErrorMessage = "Temperature is below minimum of " & CStr(TMIN * K_TO_R) & " Deg. R."
             ElseIf T > TVMAX Then
-                ErrorMessage = "Temperature is above maximum of " & CStr(TVMAX * 1.8) & " Deg. R."
+                ErrorMessage = "Temperature is above maximum of " & CStr(TVMAX * K_TO_R) & " Deg. R."
             ElseIf T > TC And Saturation Then
-                ErrorMessage = "Temperature is above critical temperature of " & CStr(TC * 1.8) & " Deg. R."
+                ErrorMessage = "Temperature is above critical temperature of " & CStr(TC * K_TO_R) & " Deg. R."
             End If
 
             ' Pressure text is appended to any temperature text, so one message can report both.
             ' The leading space separates them.
             If P <= PMIN Then
-                ' 0.0001450377 is psi per pascal, so P and the pressure limits are held in Pa.
-                ErrorMessage = ErrorMessage & " Pressure is below minimum of " & CStr(PMIN * 0.0001450377) & " psia."
+                ' PA_TO_PSI: P and the pressure limits are held in Pa.
+                ErrorMessage = ErrorMessage & " Pressure is below minimum of " & CStr(PMIN * PA_TO_PSI) & " psia."
             ElseIf P > PMAX Then
-                ErrorMessage = ErrorMessage & " Pressure is above maximum of " & CStr(PMAX * 0.0001450377) & " psia."
+                ErrorMessage = ErrorMessage & " Pressure is above maximum of " & CStr(PMAX * PA_TO_PSI) & " psia."
             ElseIf P > PC And Saturation Then
-                ErrorMessage = ErrorMessage & " Pressure is above critical pressure of " & CStr(PC * 0.0001450377) & " psia."
+                ErrorMessage = ErrorMessage & " Pressure is above critical pressure of " & CStr(PC * PA_TO_PSI) & " psia."
             End If
         End If
 
@@ -222,13 +222,13 @@ ErrTrapExitPath:
         ' targets a 1% density change; above it the step starts at 1 psi and targets 0.2%.
         rhoLim = AFTGetPropertyResults(23, Phase, False)
         If Press < rhoLim Then
-            p1 = PMIN * 0.0001450377
+            p1 = PMIN * PA_TO_PSI
             p2 = rhoLim
             DeltaP = 0.01
             rh_tol = 0.01
         Else
             p1 = rhoLim
-            p2 = PMAX * 0.0001450377
+            p2 = PMAX * PA_TO_PSI
             DeltaP = 1
             rh_tol = 0.002
         End If
