@@ -730,7 +730,7 @@ Partial Friend Class AreaChangeForm
         ' The raw K is rescaled by the square of the base area ratio. For example, a ratio of 0.5
         ' multiplies K by 0.25, and a ratio of 2 multiplies it by 4. If no case above matched, K
         ' stays 0 and the product is 0.
-        Calculate_K = Calculate_K * BaseAreaRatioSpecWindow(CType(Me, iCommonJunctionForm), Nothing, 0) ^ 2
+        Calculate_K = Calculate_K * BaseAreaRatioSpecWindow(Me, Nothing, 0) ^ 2
 
         Exit Function
 

@@ -205,8 +205,8 @@ Partial Friend Class BranchForm
                 '---Boundary Flow
                 If CHK_ImposedFlow.CheckState = System.Windows.Forms.CheckState.Checked And (CSingle(TXT_Flow.Text) <> 0!) Then
                     .BoundaryFlow = CSingle(TXT_Flow.Text)
-                    .BoundaryFlowUnits = CStr(CMB_FlowUnits.Text)
-                    .FluidName = CStr(CMB_Fluid.Text)
+                    .BoundaryFlowUnits = CMB_FlowUnits.Text
+                    .FluidName = CMB_Fluid.Text
                 Else
                     .BoundaryFlow = FLOW_NONE
                     .BoundaryFlowUnits = UNITS_NONE

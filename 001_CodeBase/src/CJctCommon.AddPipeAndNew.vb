@@ -90,7 +90,7 @@ Partial Friend Class CJctCommon
         ' to the first.
         If mvarMaxNumPipes = 2 And mvarNumberOfPipes = 1 Then
             '  first test direction - pipe in and pipe out
-            If Math.Sign(mvarPipeNumber(CInt(1))) = Math.Sign(PipeTag) Then
+            If Math.Sign(mvarPipeNumber(1)) = Math.Sign(PipeTag) Then
                 AddPipe = 2
                 Exit Function
             End If
@@ -136,8 +136,8 @@ Partial Friend Class CJctCommon
                 ' swapped into slot 1. Example: -2, 7 becomes 7, -2.
                 If mvarPipeNumber(1) < 0 And mvarPipeNumber(2) > 0 Then
                     Call SwapIntegers(mvarPipeNumber(1), mvarPipeNumber(2))
-                    Call SwapIntegers(mvarPipeIndex(CInt(1)), mvarPipeIndex(CInt(2)))
-                ElseIf Math.Sign(mvarPipeNumber(CInt(1))) = Math.Sign(mvarPipeNumber(CInt(2))) Then
+                    Call SwapIntegers(mvarPipeIndex(1), mvarPipeIndex(2))
+                ElseIf Math.Sign(mvarPipeNumber(1)) = Math.Sign(mvarPipeNumber(2)) Then
                     WriteLog()
                 End If
             End If

@@ -193,7 +193,7 @@ Partial Friend Class CJctReliefValve
         Result = mvarLossMultipliers.GetInterpolatedValue(lossMultDiamUnitFactor * LocalDiamFt, 1, True, False, 0)
         ' This test runs before the negative check, so results below the GetSpecialOutputFlags(0)
         ' threshold return the special flag value 3 even when negative.
-        If CType(Result, Double) < GetSpecialOutputFlags(0, True) Then
+        If Result < GetSpecialOutputFlags(0, True) Then
             GetLossMultiplierFromDiameter = CSng(GetSpecialOutputFlags(3, False))
         ElseIf Result < 0 Then
             ' Any other negative result becomes 0.

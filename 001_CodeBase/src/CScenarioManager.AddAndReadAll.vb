@@ -157,7 +157,7 @@ Partial Friend Class CScenarioManager
         End If
 
         ' The backup extension carries the file version, for example version 7 gives ".bak_A7".
-        ExtString = ".bak_A" & CStr(Format(OrigFileVer, "##"))
+        ExtString = ".bak_A" & Format(OrigFileVer, "##")
         ' In batch conversion the prompt is skipped, so the file is backed up and converted
         ' without asking.
         If Not BatchFlagConvertFiles Then

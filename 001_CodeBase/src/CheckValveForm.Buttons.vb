@@ -208,7 +208,7 @@ Partial Friend Class CheckValveForm
             .Text = Trim(TAB_Optional.Text)
             ' This is a text comparison, so a factor typed as "1.0" still counts as changed and
             ' shows the icon.
-            If (CStr(TXT_DesignFactorJct.Text) <> "1") Or (GetOption(FRM_SpecialCondition, -1) >= 1) Then
+            If (TXT_DesignFactorJct.Text <> "1") Or (GetOption(FRM_SpecialCondition, -1) >= 1) Then
                 .ImageIndex = 4
             Else
                 .ImageIndex = -1

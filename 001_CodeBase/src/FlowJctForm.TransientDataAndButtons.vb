@@ -302,7 +302,7 @@ Partial Friend Class FlowJctForm
             .Text = Trim(TAB_Optional.Text)
             ' The design factor is compared as text, so "1.0" or "1 " marks the tab even though it
             ' equals 1.
-            If CStr(TXT_DesignFactorJct.Text) <> "1" Or GetOption(FRM_SpecialCondition, -1) > 0 Or CSingle(TXT_Loss.Text, False, False) > 0 Then
+            If TXT_DesignFactorJct.Text <> "1" Or GetOption(FRM_SpecialCondition, -1) > 0 Or CSingle(TXT_Loss.Text, False, False) > 0 Then
                 .ImageIndex = 4
             Else
                 .ImageIndex = -1

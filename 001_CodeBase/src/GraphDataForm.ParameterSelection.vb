@@ -480,7 +480,7 @@ ByVal e As System.Windows.Forms.ItemCheckEventArgs) Handles chklst_PvSMultiplePu
             Dim strUnits As Integer
             strUnits = COMPDATA.JctTransGraphOutputParams(jctTransIndex).UnitType
             LoadJctTransientComboBox(Param2, jctTransIndex, CStr(strUnits))
-            CheckFlag = Change_ComboBox_ListIndex(Param1, CStr(""))
+            CheckFlag = Change_ComboBox_ListIndex(Param1, "")
             DirtySet = True
         End With
 

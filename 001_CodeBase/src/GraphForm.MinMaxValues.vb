@@ -48,7 +48,7 @@ Partial Friend Class GraphForm
 			valibby = Math.Abs(valibby / minVal)
 		End If
 
-		maxTick = CDbl(4)
+		maxTick = 4
 
 		'--------z>m---------- 
 		If (valDif > minVal And minVal >= 0) Or (minVal = maxVal And minVal > 0) Then

@@ -121,7 +121,7 @@ Partial Public Class SizingMethodUC
 		If Not Reform Then
 			' Entry 1 is set to 0 before entry 2 is written, so a multiplier from the other mode
 			' does not stay set alongside the explicit size.
-			OptimizationData.GACtrlData(1).ParamVal = CDbl(0)
+			OptimizationData.GACtrlData(1).ParamVal = 0
 			OptimizationData.GACtrlData(2).ParamVal = CommonNumbers.CLong(TXT_GAPopulation.Text, False)
 		Else
 			TXT_GAPopulation.Focus()
@@ -140,8 +140,8 @@ Partial Public Class SizingMethodUC
 		TXT_GAPopulationMultiplier.Text = ""
 		TXT_GAPopulation.Text = ""
 		' Both entries are 0 in this mode, and both boxes are disabled.
-		OptimizationData.GACtrlData(1).ParamVal = CDbl(0)
-		OptimizationData.GACtrlData(2).ParamVal = CDbl(0)
+		OptimizationData.GACtrlData(1).ParamVal = 0
+		OptimizationData.GACtrlData(2).ParamVal = 0
 
 	End Sub
 	''' <summary>
@@ -447,7 +447,7 @@ Partial Public Class SizingMethodUC
 		CommonControls.CheckParameterMagnitude(TXT_GAPopulation, OptimizationData.GACtrlData(CInt(TXT_GAPopulation.Tag)).ParamName, 0.0#, 0, 0.0#, 2, Reform, False)
 		If Not Reform Then
 			'first set the multiplier to 0 to be safe
-			OptimizationData.GACtrlData(1).ParamVal = CDbl(0)
+			OptimizationData.GACtrlData(1).ParamVal = 0
 			OptimizationData.GACtrlData(2).ParamVal = CommonNumbers.CLong(TXT_GAPopulation.Text, False)
 		Else
 			TXT_GAPopulation.Focus()

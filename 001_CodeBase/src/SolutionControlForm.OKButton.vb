@@ -171,7 +171,7 @@ Partial Friend Class SolutionControlForm
 
                 ' A blank field is not checked. A converted value below 0 is reported as below
                 ' absolute zero.
-                If Len(CStr(TXT_IsothermalTemperature.Text)) > 0 Then
+                If Len(TXT_IsothermalTemperature.Text) > 0 Then
                     If ConvertTemperature(CSingle(TXT_IsothermalTemperature.Text, False, False), CMB_IsothermalTemperatureUnits.Text, "") < 0 Then
                         MsgBox("Isothermal temperature is less than absolute zero.", MsgBoxStyle.Information, AFTAppName)
                         CloseFormFlag = False
@@ -194,7 +194,7 @@ Partial Friend Class SolutionControlForm
         CheckSpecWinTemperature(TXT_MinimumTemperatureLimit, CMB_TemperatureLimitUnits, Cancel)
 
         'CHECK VALID RANGE
-        If Len(CStr(TXT_MaximumTemperatureLimit.Text)) > 0 And Len(CStr(TXT_MinimumTemperatureLimit.Text)) > 0 Then
+        If Len(TXT_MaximumTemperatureLimit.Text) > 0 And Len(TXT_MinimumTemperatureLimit.Text) > 0 Then
 
             ' Uses <=, so equal limits are rejected as well. If either field is blank, this
             ' comparison is skipped.

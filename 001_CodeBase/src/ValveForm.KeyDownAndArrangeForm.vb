@@ -391,9 +391,9 @@ Partial Friend Class ValveForm
         ' Hiding the two valve source options above frees 40 pixels, so the option, frame height
         ' and the frames below all move up by that amount.
         OPT_ValveSource_User.Top -= 40
-        FRM_ValveSource.Height -= CInt(40)
-        FRM_LossModel.Top -= CInt(40)
-        FRM_LossSource.Top -= CInt(40)
+        FRM_ValveSource.Height -= 40
+        FRM_LossModel.Top -= 40
+        FRM_LossSource.Top -= 40
         ' FRM_LossModel was just moved up 40, so the reduced-port frame and its check box are
         ' placed again to follow it.
         FRM_RedPortLoss.Top = FRM_LossModel.Top
@@ -425,7 +425,7 @@ Partial Friend Class ValveForm
                 OPT_IncludeCost_CostReportOnly.Text = "Include Cost in &Report"
                 OPT_IncludeCost_All.Visible = False
                 ' The "include all" option is hidden, so the frame is 20 pixels shorter.
-                FRM_Sizing.Height -= CInt(20)
+                FRM_Sizing.Height -= 20
                 FRM_Sizing.Text = "Cost Report"
             Else
                 TAB_Sizing.TabVisible = False

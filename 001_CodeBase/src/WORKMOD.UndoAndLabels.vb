@@ -385,7 +385,7 @@ Partial Module WORKMOD
         FileOpen(TempFNum, INI_FileName, OpenMode.Input)
         ' Error 53 is the Visual Basic file-not-found number, and it gets its own message. Any
         ' other nonzero error shows the generic message.
-        If Err().Number = CInt(53) Then  'file not found
+        If Err().Number = 53 Then  'file not found
             ErrString = INI_FileName & " file not found. Defaults must first be Set"
             ErrString = ErrString & " before they can be recalled as User defaults."
             VB.MsgBox(ErrString, MsgBoxStyle.Exclamation, AFTAppName)

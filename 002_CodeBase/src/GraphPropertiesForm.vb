@@ -619,7 +619,7 @@ Partial Friend Class GraphPropertiesForm
         ' VB copies ByRef property arguments back on return, so this call rewrites YAxis.Minimum,
         ' YAxis.Maximum and YAxis.Interval with the rounded values. The Interval passed in is
         ' never read.
-        Me.SetMinMaxVals(YAxis.Minimum, YAxis.Maximum, CDbl(0), YAxis.Interval)
+        Me.SetMinMaxVals(YAxis.Minimum, YAxis.Maximum, 0, YAxis.Interval)
 
         Return True
 
@@ -854,12 +854,12 @@ Partial Friend Class GraphPropertiesForm
             YAxis.LabelStyle.Format = FindAxisNumberFormat(Increment)
             If stacked = True Then
                 ' The interval is adjusted to make primary and secondary axis equal
-                Me.SetMinMaxVals(YAxis.Minimum, YAxis.Maximum, CDbl(0), YAxis.Interval)
+                Me.SetMinMaxVals(YAxis.Minimum, YAxis.Maximum, 0, YAxis.Interval)
             Else
                 ' Passing the literal 0 keeps the call from writing a step back to YAxis.Interval.
                 ' Only the rounded ends are stored here, and the interval is then set from the
                 ' primary axis below.
-                Me.SetMinMaxVals(YAxis.Minimum, YAxis.Maximum, CDbl(0), 0)
+                Me.SetMinMaxVals(YAxis.Minimum, YAxis.Maximum, 0, 0)
 
                 ' Adjust the interval so that the secondary axis has gridlines that are the same height
                 ' as those on the primary y-axis.
