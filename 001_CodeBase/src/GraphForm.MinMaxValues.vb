@@ -32,21 +32,14 @@ Partial Friend Class GraphForm
 	''' ticks, and minT half that spacing. The incoming maxTick and minT values are not read.
 	''' </summary>
 	Public Sub SetMinMaxVals(ByRef minVal As Double, ByRef maxVal As Double, ByRef minT As Double, ByRef maxTick As Double)
-		Dim maxMax, minMin, maxMag, minMag, valDif, valibby As Double
+		Dim maxMax, minMin, maxMag, minMag, valDif As Double
 		' The branch choice rests on this span. When it exceeds the distance from zero of the end
 		' nearer zero, the axis is anchored at zero: 40..370 spans 330 > 40, so the axis starts at
 		' 0.
 		valDif = maxVal - minVal
-		valibby = 0
 		Dim lik As Integer
 		Dim prvMaxTick As Double
 
-
-		If Math.Abs(maxVal) > Math.Abs(minVal) Then
-			valibby = Math.Abs(valibby / maxVal)
-		Else
-			valibby = Math.Abs(valibby / minVal)
-		End If
 
 		maxTick = 4
 
