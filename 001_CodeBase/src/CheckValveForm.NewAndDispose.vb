@@ -9,7 +9,7 @@ Partial Friend Class CheckValveForm
 
     Inherits System.Windows.Forms.Form
     ' Set by the first disposing call of Dispose.
-    Private aa As Boolean
+    Private DisposeCalled As Boolean
 
 #Region "Properties"
 
@@ -34,8 +34,8 @@ Partial Friend Class CheckValveForm
         If Disposing Then
             ' The flag is set only on the first disposing call. A later Dispose leaves it as it
             ' is.
-            If Not aa Then
-                aa = True
+            If Not DisposeCalled Then
+                DisposeCalled = True
             End If
             ' The container may be Nothing, so it is checked before it is disposed.
             If components IsNot Nothing Then

@@ -301,8 +301,8 @@ Partial Friend Class CurveFitConfigurationForm
         ' after printing.
         Dim gg = gra.Style.Border.BorderStyle
         Dim hh = gra.ChartArea.Style.Border.BorderStyle
-        Dim jj As System.Drawing.Color
-        jj = gra.BackColor
+        Dim SavedBackColor As System.Drawing.Color
+        SavedBackColor = gra.BackColor
         gra.Style.Border.BorderStyle = C1.Win.C1Chart.BorderStyleEnum.None
         gra.ChartArea.Style.Border.BorderStyle = C1.Win.C1Chart.BorderStyleEnum.None
         gra.BackColor = System.Drawing.SystemColors.Window
@@ -322,7 +322,7 @@ Partial Friend Class CurveFitConfigurationForm
 
         gra.Style.Border.BorderStyle = gg
         gra.ChartArea.Style.Border.BorderStyle = hh
-        gra.BackColor = jj
+        gra.BackColor = SavedBackColor
 
     End Sub
     ''' <summary>

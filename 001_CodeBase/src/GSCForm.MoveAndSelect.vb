@@ -360,7 +360,7 @@ Partial Friend Class GSCForm
         Dim Name As String
 		Dim VarJctType As Integer
 		Dim JctTypeName As String
-		Dim bb As System.Drawing.Graphics
+		Dim ComboGraphics As System.Drawing.Graphics
         Dim widestring As Integer
         Dim s As String
         Dim TemplateJctNum As Integer
@@ -483,17 +483,17 @@ Partial Friend Class GSCForm
 
             'item;  Fix dropdown width for areas
             If CMB_VariableEditor.Items.Count > 0 Then
-                bb = CMB_VariableEditor.CreateGraphics
+                ComboGraphics = CMB_VariableEditor.CreateGraphics
                 ' The width is reset to 1 before measuring so the dropdown fits the widest item of
                 ' this list, not one left from an earlier column. MeasureString gives a Single,
                 ' which Option Strict Off converts to Integer implicitly.
                 CMB_VariableEditor.DropDownWidth = 1
                 ' Every item came from a Split, so each one is a String.
                 For Each JctTypeName In CMB_VariableEditor.Items
-                    widestring = bb.MeasureString(JctTypeName, CMB_VariableEditor.Font).Width
+                    widestring = ComboGraphics.MeasureString(JctTypeName, CMB_VariableEditor.Font).Width
                     If CMB_VariableEditor.DropDownWidth < widestring Then CMB_VariableEditor.DropDownWidth = widestring
                 Next JctTypeName
-                bb.Dispose()
+                ComboGraphics.Dispose()
             End If
         End If
 		System.Windows.Forms.Cursor.Current = CurrentCursor

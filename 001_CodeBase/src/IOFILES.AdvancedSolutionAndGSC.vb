@@ -389,7 +389,7 @@ ErrHandler:
         Dim sValue As String
         Dim indx As Integer
         
-        Dim temp1 As String
+        Dim GSCHeading As String
         Dim iFound As Integer
 
         Err_Renamed = 0
@@ -400,8 +400,8 @@ ErrHandler:
         ' The count comes from LocalUDT, while the writer uses GSCData's count. Keys beyond this
         ' count are not read, and a count of 0 reads nothing.
         For indx = 1 To LocalUDT.NumDOTCtrlData
-            temp1 = "GSC Data" & ToSTR(indx)
-            GetInputLine(temp1, iFound, sValue, ErrLocation) 'go to next line in file 
+            GSCHeading = "GSC Data" & ToSTR(indx)
+            GetInputLine(GSCHeading, iFound, sValue, ErrLocation) 'go to next line in file 
             If (iFound = 0) And Err_Renamed Then Exit Sub
             'and get value of Variable Name = Value data.
             If iFound > 0 Then

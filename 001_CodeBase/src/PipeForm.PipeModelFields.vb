@@ -3,7 +3,7 @@ Imports C1.Win.C1FlexGrid
 Partial Friend Class PipeForm
 	Inherits System.Windows.Forms.Form
 	' Set by the first disposing call of Dispose.
-	Private bb As Boolean
+	Private DisposeCalled As Boolean
 
     ''' <summary>
     ''' Upper bound 5 gives six elements, indices 0 to 5, all False at first.
@@ -29,10 +29,10 @@ Partial Friend Class PipeForm
 	<System.Diagnostics.DebuggerNonUserCode()>
 	Protected Overloads Overrides Sub Dispose(ByVal Disposing As Boolean)
 		If Disposing Then
-            ' bb only goes from False to True here, and only on the Disposing path; a finalizer
+            ' DisposeCalled only goes from False to True here, and only on the Disposing path; a finalizer
             ' call leaves it unchanged.
-            If Not bb Then
-                bb = True
+            If Not DisposeCalled Then
+                DisposeCalled = True
             End If
 			' components stays Nothing when no designer component needs it, so the check avoids a
 			' NullReferenceException.

@@ -34,7 +34,7 @@ Partial Module RENVEVIAGraphFunctions
         Dim CurrentTotalLength As Single
         Dim ns As Integer
         Dim NumPipeSections As Integer
-        Dim zz As Integer
+        Dim SectionNum As Integer
         Dim SectionIndex As Integer
         Dim Length As Single
         Dim PipeSecLen As Single
@@ -123,19 +123,19 @@ Partial Module RENVEVIAGraphFunctions
                 PipeSecLen = TotalPipeLen / NumPipeSections
                 ' -----
                 ' Loop to get pipe output values
-                For zz = 0 To NumPipeSections
+                For SectionNum = 0 To NumPipeSections
                     If Common_Mod.GetAppNumber = 6 Then
-                        PipeSecLen = TransOutFile.GetAxPointSingleValue(PipeInternalParameters.PIPE_INTERNAL_X, PipeIndex, zz, 0.0F, TimeStep, ParamInfo.XUnits)
+                        PipeSecLen = TransOutFile.GetAxPointSingleValue(PipeInternalParameters.PIPE_INTERNAL_X, PipeIndex, SectionNum, 0.0F, TimeStep, ParamInfo.XUnits)
                     End If
                     If ns = 1 Then
-                        SectionIndex = zz
+                        SectionIndex = SectionNum
                     Else
-                        SectionIndex = NumPipeSections - zz
+                        SectionIndex = NumPipeSections - SectionNum
                     End If
-                    ' The last point of each pipe is placed at the running total rather than at zz
+                    ' The last point of each pipe is placed at the running total rather than at SectionNum
                     ' * PipeSecLen. That way the pipe's end and the next pipe's first point share
                     ' the same x, and rounding does not build up along the path.
-                    If zz = NumPipeSections Then
+                    If SectionNum = NumPipeSections Then
                         CurrentTotalLength += TotalPipeLen
                         Length = CurrentTotalLength
                     Else
@@ -167,7 +167,7 @@ Partial Module RENVEVIAGraphFunctions
                                     End If
                                 End If
                             Else
-                                Length = zz * PipeSecLen + CurrentTotalLength
+                                Length = SectionNum * PipeSecLen + CurrentTotalLength
                             End If
                         End If
                     End If
@@ -227,7 +227,7 @@ Partial Module RENVEVIAGraphFunctions
                     ' Idx counts sections, not points added. It matches a point index in the
                     ' series only while each section adds a single point.
                     Idx += 1
-                Next zz
+                Next SectionNum
 
                 'Retrieve/Store Junction Labels:
                 'These are used not just for the profile graph but for any time vs or xx vs time

@@ -551,13 +551,13 @@ Partial Friend Class VisualOptionsForm
     End Function
     Private Sub Load_ListBoxes()
         Dim Temp, TempNumState As Integer
-        Dim Temp1 As Boolean
+        Dim PrevLoadFlag As Boolean
 
         If EXE_Mode Then On Error Resume Next
 
         ' The previous LoadFlag is restored at the end, not forced to False. This way a call
         ' made during form load leaves the form still in load mode.
-        Temp1 = LoadFlag
+        PrevLoadFlag = LoadFlag
         LoadFlag = True
 
         LVW_OutParamDescription.Items.Clear()
@@ -689,12 +689,12 @@ Partial Friend Class VisualOptionsForm
         LST_JctResults.Visible = True
         LST_JctResults.SelectedIndex = -1
 
-        LoadFlag = Temp1
+        LoadFlag = PrevLoadFlag
 
     End Sub
     Private Sub LoadColorMap()
 
-        Dim Temp1, Temp As Integer
+        Dim MapIndex, Temp As Integer
 
         LoadColorMapList()
 
@@ -740,12 +740,12 @@ Partial Friend Class VisualOptionsForm
             ReDim ColorMapColor(NumMaps)
         End If
 
-        For Temp1 = 1 To NumMaps
-            ColorMapValue(Temp1) = VisualOutput.VRColorMapValue(InOutType, Temp1)
-            ColorMapOperator(Temp1) = VisualOutput.VRColorMapOper(InOutType, Temp1)
-            ColorMapColor(Temp1) = VisualOutput.VRColorMapColor(InOutType, Temp1)
-            AddColorMapToGrid(Temp1, 0)
-        Next Temp1
+        For MapIndex = 1 To NumMaps
+            ColorMapValue(MapIndex) = VisualOutput.VRColorMapValue(InOutType, MapIndex)
+            ColorMapOperator(MapIndex) = VisualOutput.VRColorMapOper(InOutType, MapIndex)
+            ColorMapColor(MapIndex) = VisualOutput.VRColorMapColor(InOutType, MapIndex)
+            AddColorMapToGrid(MapIndex, 0)
+        Next MapIndex
 
         ' Bits 1 to 4 of VRColorMapOptions drive the four map checkboxes. GetBit returns 0 or
         ' 1, which are the Unchecked and Checked values.
