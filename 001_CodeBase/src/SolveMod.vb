@@ -644,7 +644,7 @@ Module SolveMod
                         End With
                     End If
                     If Res(2) <= 0 Then
-                        Dim TK As Double = T / 1.8
+                        Dim TK As Double = T / K_TO_R
                         If TK <= 0 Then TK = 288.15
                         Res(2) = FluidMuRef * (TK / 273.15) ^ 1.5 * (273.15 + FluidSutherlandS) / (TK + FluidSutherlandS) * 0.671969
                     End If
@@ -1523,7 +1523,7 @@ Module SolveMod
                     Return (K1 / Math.Max(Re, 1) + Ki * (1 + Kd / (D * 12) ^ 0.3)) * Dyn
                 End If
                 'equivalent length in feet (the metric table's in meters)
-                X = .LossValueUser2 * If(SystemData.AltLossFactorMethod = alternateLossMethodEnum.alternateLossMethodEquivLength_Metric, 3.28084, 1)
+                X = .LossValueUser2 * If(SystemData.AltLossFactorMethod = alternateLossMethodEnum.alternateLossMethodEquivLength_Metric, M_TO_FT, 1)
                 Return FrictionFactor(Re, 0) * X / D * Dyn
             End With
         End If
