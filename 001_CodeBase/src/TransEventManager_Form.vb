@@ -320,14 +320,8 @@ Friend Class TransEventManager_Form
     End Sub
 
     Private Sub LoadSelectedSimpleEvent(SelectedEvent As TransientEventSimple)
+        HideSelectedSimpleEventFrame()
         FRM_SelectedSimpleEvent.Enabled = True
-        If FRM_SelectedSimpleEvent.Controls.Count > 1 Then
-            Dim oldCtl As Control = FRM_SelectedSimpleEvent.Controls(1)
-            FRM_SelectedSimpleEvent.Controls.RemoveAt(1)
-            Dim oldUC As TransEvent_UC = TryCast(oldCtl, TransEvent_UC)
-            If oldUC IsNot Nothing Then RemoveHandler oldUC.Changed, AddressOf SimpleEventChanged
-            oldCtl.Dispose()
-        End If
 
         Dim xUC As New TransEvent_UC(SelectedEvent)
         AddHandler xUC.Changed, AddressOf SimpleEventChanged
