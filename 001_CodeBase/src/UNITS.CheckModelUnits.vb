@@ -122,7 +122,7 @@ Partial Module UNITS
 		' ACCOUNTS FOR WHEN ONLY SOME RADIO BUTTON OPTIONS ARE AVAILABLE, BUT THESE OPTIONS MAY
 		' CHANGE WHEN PARAMETERS SUCH AS "SIZE" CHANGE (E.G. APERTURE WHEN TEE SIZE CHANGES)
 		'-----------------------------------------------------------------------------------------
-		Dim UnitError, iPipe, iJct, iCondition, iVariable As Integer
+		Dim UnitError, iPipe, iJct, iCondition As Integer
 		' Slots are indexed by SysUnit dimension codes, so every code used here must lie in 0 to
 		' 40. Each dimension shares one flag slot across all junctions, pipes and alerts in this
 		' call.
@@ -510,8 +510,7 @@ Partial Module UNITS
 		Next iPipe
 		' DESIGN ALERTS
 		For iCondition = 1 To DesignAlertMgr.NumDesignAlertSets
-			For iVariable = iCondition To iCondition
-				With DesignAlertMgr.DesignAlertSet(iVariable)
+				With DesignAlertMgr.DesignAlertSet(iCondition)
 					For iPipe = 1 To .NumDesignAlertParams
 						Select Case .DASetObjType
 							Case objtypesEnum.objtypePipe
@@ -533,7 +532,6 @@ Partial Module UNITS
 						If UnitError > 0 Then ErrLocation = ErrLocation & vbCrLf & " Design Alert '" & .DASetName & "' " & .DesignAlertParam(iPipe).Units
 					Next
 				End With
-			Next
 		Next
 	End Sub
 
