@@ -429,11 +429,7 @@ Partial Module WORKMOD
 
         For i = 1 To NumberSelectedPipes
             P = SelectPipeArray(i)
-            ' A pipe already in the requested state is left as it is.
-            If PipeObj(P).Locked = CBool(LockFlag) Then
-            Else
-                PipeObj(P).Locked = CBool(LockFlag)
-            End If
+            PipeObj(P).Locked = CBool(LockFlag)
         Next i
 
         For i = 1 To NumberSelectedAnnotations
