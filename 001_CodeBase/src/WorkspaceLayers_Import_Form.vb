@@ -404,7 +404,7 @@ Public Class WorkspaceLayers_Import_Form
         End With
     End Sub
 
-    Private Sub GRD_SelectScenarios_MouseDown(sender As Object, e As MouseEventArgs) Handles GRD_SelectScenarios.MouseUp
+    Private Sub GRD_SelectScenarios_MouseUp(sender As Object, e As MouseEventArgs) Handles GRD_SelectScenarios.MouseUp
         UpdateSelectedScenariosCount()
     End Sub
 
