@@ -180,7 +180,7 @@ Partial Module RENVEVIAGraphFunctions
                 If PumpJctIndex > 0 AndAlso JctObj(PumpJctIndex).JPump.PumpType <= 0 Then
                     'A centrifugal pump is a Shutoff pump
                     Dim sTemp As String = ""
-                    If GetAppNumber(sTemp) = 1 Then
+                    If GetAppNumber(sTemp) = appNumbers.appNumberFathom Then
                         If PumpvSystemGraphInstruction.PumpSysCurveType = RENVEVIAGraphInstruction_PumpvSystem.PumpSystemCurveTypeEnum.InterstageBleed Then
                             Title = LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, "Interstage Bleed Pump Curve", "", "", "", "", "", "")
                         Else
@@ -191,7 +191,7 @@ Partial Module RENVEVIAGraphFunctions
                     End If
                     Title = Title & " " & LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, "vs.", "", "", "", "", "", "") & " "
                 End If
-                If GetAppNumber("") = 1 Then
+                If GetAppNumber("") = appNumbers.appNumberFathom Then
                     If PumpvSystemGraphInstruction.PumpSysCurveType = RENVEVIAGraphInstruction_PumpvSystem.PumpSystemCurveTypeEnum.InterstageBleed Then
                         Title = Title & LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, "Flow", "", "", "", "", "", "")
                         'Add the upstream source and it's compressor if any
@@ -240,7 +240,7 @@ Partial Module RENVEVIAGraphFunctions
                 If NonCompressorFound = False Then
                     'This is a composite   COMPRESSOR curve
                     Dim sTemp As String = ""
-                    If GetAppNumber(sTemp) = 1 Then
+                    If GetAppNumber(sTemp) = appNumbers.appNumberFathom Then
                         Title = LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, "Composite Pump Curve", "", "", "", "", "", "")
                     Else
                         Title = LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, "Composite Compressor/Fan Curve", "", "", "", "", "", "")
@@ -249,7 +249,7 @@ Partial Module RENVEVIAGraphFunctions
                 End If
                 Title = Title & LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, "System Curve", "", "", "", "", "", "")
                 Dim STemp1 As String = ""
-                If GetAppNumber(STemp1) = 1 Then
+                If GetAppNumber(STemp1) = appNumbers.appNumberFathom Then
                     ' The lookup key changes with the count. One listed tag gives "Pump xxxx" and
                     ' two or more give "Pumps xxxx", for example tags 3 and 7 giving "3, 7" with
                     ' the plural key.
@@ -273,7 +273,7 @@ Partial Module RENVEVIAGraphFunctions
             ' The pump or compressor/fan "vs." prefix appears only when the pump curve is shown.
             If SlurryGraphInstruction.SlurryShowPumpCurve Then
                 Dim STemp As String = ""
-                If GetAppNumber(STemp) = 1 Then
+                If GetAppNumber(STemp) = appNumbers.appNumberFathom Then
                     Title = LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, "Pump", "", "", "", "", "", "")
                 Else
                     Title = LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, "Compressor/Fan", "", "", "", "", "", "")
@@ -296,7 +296,7 @@ Partial Module RENVEVIAGraphFunctions
                     Dim sTemp As String = ""
                     ' Or evaluates both GetAppNumber calls. "Flow Length" is used for app 1 or 6,
                     ' or for steady analysis, and the general "Length" otherwise.
-                    If ((GetAppNumber(sTemp) = 1 Or GetAppNumber("") = 6) OrElse FORMMDI.AnalysisType = analysisTypeEnum.analysisTypeSteady) Then
+                    If ((GetAppNumber(sTemp) = appNumbers.appNumberFathom Or GetAppNumber("") = appNumbers.appNumberArrow) OrElse FORMMDI.AnalysisType = analysisTypeEnum.analysisTypeSteady) Then
                         XAxisParamName = LanguageObj.GetLangString(LangGroupEnum.langgroupGRAPH_INFO, "Flow Length", "", "", "", "", "", "")
                     Else
                         XAxisParamName = LanguageObj.GetLangString(LangGroupEnum.langgroupGENERAL, "Length", "", "", "", "", "", "")

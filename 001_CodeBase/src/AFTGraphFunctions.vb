@@ -19,7 +19,7 @@ Partial Module RENVEVIAGraphFunctions
     ''' Evaluated once when the module is first used: "Pump" for app numbers 1 and 9,
     ''' "Compressor/Fan" otherwise.
     ''' </summary>
-    Dim PumpTypeText As String = If(GetAppNumber("") = 1 Or GetAppNumber("") = 9, "Pump", "Compressor/Fan")
+    Dim PumpTypeText As String = If(GetAppNumber("") = appNumbers.appNumberFathom Or GetAppNumber("") = appNumbers.appNumberImpulse, "Pump", "Compressor/Fan")
     ''' <summary>
     ''' Module-level and shared by every call: cleared at the start of each parameter, so an alert
     ''' name is plotted once per parameter, across devices, flow paths and linked parameters.
@@ -281,8 +281,8 @@ Partial Module RENVEVIAGraphFunctions
         End If
 
         If Instruction.GraphType = GraphTypeEnum.Profile Then
-            If GetAppNumber("") = 1 Or (GetAppNumber("") = 9 And FORMMDI.AnalysisType = analysisTypeEnum.analysisTypeSteady) Then
-            ElseIf (GetAppNumber("") = 9 And FORMMDI.AnalysisType = analysisTypeEnum.analysisTypeTransientWH) Then
+            If GetAppNumber("") = appNumbers.appNumberFathom Or (GetAppNumber("") = appNumbers.appNumberImpulse And FORMMDI.AnalysisType = analysisTypeEnum.analysisTypeSteady) Then
+            ElseIf (GetAppNumber("") = appNumbers.appNumberImpulse And FORMMDI.AnalysisType = analysisTypeEnum.analysisTypeTransientWH) Then
                 If (Param.ParameterID = 3 Or Param.ParameterID = 15 Or Param.ParameterID = 4) Then
                     Return True
                 End If

@@ -563,7 +563,7 @@ Partial Friend Class CJctTank
             Dim DummyStr As String = ""
             ' Data that came from the other application keeps its tank type only when GetAppNumber
             ' returns 1; otherwise it becomes type 0.
-            If GetAppNumber(DummyStr) <> 1 Then TankType = 0
+            If GetAppNumber(DummyStr) <> appNumbers.appNumberFathom Then TankType = 0
         End If
 
         If DataStringVersion <= 1 Then '1 means "DT (file version 4.1.22.5)" so this is the last time this modification makes sense. 

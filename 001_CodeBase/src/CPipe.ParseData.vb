@@ -153,7 +153,7 @@ Partial Friend Class CPipe
                 If Not ToUpperAFT(VB.Right(MaterialType, 1)) = "S" Then
                     If Not IsPipeMSTInDatabase(Material, Size, MaterialType) Then MaterialType = MaterialType & "S"
                 End If
-            ElseIf (OrigFileAppNum = appNumbers.appNumberCurrent) And (GetAppNumber() = 1) And (GetAppVersion() = 8) Then
+            ElseIf (OrigFileAppNum = appNumbers.appNumberCurrent) And (GetAppNumber() = appNumbers.appNumberFathom) And (GetAppVersion() = 8) Then
                 If Not ToUpperAFT(VB.Right(MaterialType, 1)) = "S" Then
                     If Not IsPipeMSTInDatabase(Material, Size, MaterialType) Then MaterialType = MaterialType & "S"
                 End If

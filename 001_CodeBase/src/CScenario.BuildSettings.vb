@@ -79,7 +79,7 @@ Partial Friend Class CScenario
 				' For app numbers 9 and 20, analysis type 2 is mapped to 1, and a missing entry
 				' defaults to 3. For all other apps, type 3 is mapped to 1, and a missing entry
 				' defaults to 1.
-				If GetAppNumber("") = 9 Or GetAppNumber("") = 20 Then
+				If GetAppNumber("") = appNumbers.appNumberImpulse Or GetAppNumber("") = appNumbers.appNumberXStream Then
 					If ScenarioAnalysisType = 2 Then
 						ScenarioAnalysisType = 1
 					End If
@@ -89,7 +89,7 @@ Partial Friend Class CScenario
 					End If
 				End If
 			Else
-				If GetAppNumber("") = 9 Or GetAppNumber("") = 20 Then
+				If GetAppNumber("") = appNumbers.appNumberImpulse Or GetAppNumber("") = appNumbers.appNumberXStream Then
 					ScenarioAnalysisType = 3
 				Else
 					ScenarioAnalysisType = 1

@@ -259,8 +259,8 @@ Partial Friend Class CScenarioManager
         ' Decides whether the file has a per-scenario fluid section to read before the visual
         ' report control data.
         ScenarioStringFlag = (OrigFileAppNum = appNumbers.appNumberFathom) 'defines whether scenario string fields need commas
-        ScenarioStringFlag = ScenarioStringFlag And GetAppNumber("New Format") = 9
-        ScenarioStringFlag = ScenarioStringFlag Or (OrigFileAppNum = appNumbers.appNumberImpulse And GetAppNumber("Pre 2015") = 1)
+        ScenarioStringFlag = ScenarioStringFlag And GetAppNumber("New Format") = appNumbers.appNumberImpulse
+        ScenarioStringFlag = ScenarioStringFlag Or (OrigFileAppNum = appNumbers.appNumberImpulse And GetAppNumber("Pre 2015") = appNumbers.appNumberFathom)
         If ScenarioStringFlag Or OrigFileAppNum = GetAppNumber("Arrow") Then
             For Scenario = 1 To mvarNumScenarios
                 FORMMDI.displayStatus("Reading Scenario #" & ToSTR(Scenario) & " of " & ToSTR(mvarNumScenarios) & " -- Fluid Data")

@@ -578,7 +578,7 @@ Friend Class ExcelForm
             ' Either label is stored under the same TankSummary key, and GetObjType accepts both.
             If COMPDATA.NumberOfComponentTypes(JunctionTypeEnum.TANK) > 0 Then
                 Dim Temp$ = ""
-                If GetAppNumber(Temp) = 6 Then
+                If GetAppNumber(Temp) = appNumbers.appNumberArrow Then
                     ObjectTypeDisplay.Add(ObjTypeEnum.TankSummary, "Tank Summary")
                 Else
                     ObjectTypeDisplay.Add(ObjTypeEnum.TankSummary, "Reservoir Summary")

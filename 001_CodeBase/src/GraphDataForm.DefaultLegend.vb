@@ -35,7 +35,7 @@ Partial Friend Class GraphDataForm
         tempPumpString = "Pump"
         ' Every pump-curve title below uses tempPumpString. It reads "Compressor/Fan" when
         ' GetAppNumber returns 6 and "Pump" otherwise.
-        If GetAppNumber(AppStr) = 6 Then
+        If GetAppNumber(AppStr) = appNumbers.appNumberArrow Then
             tempPumpString = "Compressor/Fan"
         End If
 

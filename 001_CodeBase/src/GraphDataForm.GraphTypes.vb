@@ -233,7 +233,7 @@ Partial Friend Class GraphDataForm
 					Dim emptystring As String = ""
 					' When the application number is 6, the second entry of each list is chosen,
 					' which gives the traditional method, mass flow and pressure.
-					If GetAppNumber(emptystring) = 6 Then
+					If GetAppNumber(emptystring) = appNumbers.appNumberArrow Then
 						cmb_PvSGenerationMethod.SelectedIndex = 1
 						cmb_PVSFlowType.SelectedIndex = 1
 						cmb_PvSPressureType.SelectedIndex = 1
@@ -270,7 +270,7 @@ Partial Friend Class GraphDataForm
 				
 				Dim emptystring As String = ""
 				' These defaults are applied on every call, so an earlier choice is replaced.
-				If GetAppNumber(emptystring) = 6 Then
+				If GetAppNumber(emptystring) = appNumbers.appNumberArrow Then
 					cmb_SystemFlowType.SelectedIndex = 1
 					cmb_SystemPressureType.SelectedIndex = 1
 					cmb_SystemSearchMethod.SelectedIndex = 0

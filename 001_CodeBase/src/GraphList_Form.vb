@@ -718,9 +718,9 @@ Friend Class GraphList_Form
                     ' messbar is passed ByRef to GetAppNumber, so it is cleared before the second
                     ' call and set to the message text only after both calls. App numbers 6 and 20
                     ' say "Compressor/Fan", and all others say "Pump".
-                    Dim isCompFan = GetAppNumber(messbar) = 6
+                    Dim isCompFan = GetAppNumber(messbar) = appNumbers.appNumberArrow
                     messbar = ""
-                    gType = If(isCompFan Or GetAppNumber(messbar) = 20, "Compressor/Fan", "Pump")
+                    gType = If(isCompFan Or GetAppNumber(messbar) = appNumbers.appNumberXStream, "Compressor/Fan", "Pump")
                     messbar = "Only " + gType + " vs. System Curve graph types can be added to a Multi-Scenario graph folder."
 
                     ShowMessage(messbar, MessageBoxButtons.OK, MessageBoxIcon.Warning, Nothing, HelpSource.HelpEnum.None, MessageBoxDefaultButton.Button1)
@@ -1499,9 +1499,9 @@ Friend Class GraphList_Form
                 FORMGraph.GraphAxisX.Title.Text = ""
                 FORMGraph.GraphAxisY.Title.Text = ""
                 FORMGraph.GraphAxisY2.Title.Text = ""
-                If GetAppNumber() = 1 Or GetAppNumber() = 9 Then
+                If GetAppNumber() = appNumbers.appNumberFathom Or GetAppNumber() = appNumbers.appNumberImpulse Then
                     FORMGraph.GraphHeader.Text = "Pump vs. System - Multi-Scenario"
-                ElseIf GetAppNumber() = 6 Or GetAppNumber() = 20 Then
+                ElseIf GetAppNumber() = appNumbers.appNumberArrow Or GetAppNumber() = appNumbers.appNumberXStream Then
                     FORMGraph.GraphHeader.Text = "Compressor/Fan vs. System - Multi-Scenario"
                 End If
 
@@ -1900,7 +1900,7 @@ Friend Class GraphList_Form
                             If EnableMisaVoFeatures Then
                                 .chkOption.Text = "Make Multi-Scenario Graph Folder"
                             Else
-                                If GetAppNumber() = 1 Then
+                                If GetAppNumber() = appNumbers.appNumberFathom Then
                                     .chkOption.Text = "Make Multi-Scenario Pump vs. System Folder"
                                     .Width = 300
                                 Else
@@ -2574,7 +2574,7 @@ Friend Class GraphList_Form
                     Select Case Jct
                         Case JunctionTypeEnum.PUMP
                             paramgroup = GetOutputParamGroupFromGroupNumber(OutputParamGroupEnum.paramGroupPmpTransient)
-                            If GetAppNumber() = 1 Then
+                            If GetAppNumber() = appNumbers.appNumberFathom Then
                                 FORMGraphData.cmb_XTSTypes.AFTListSetSelectedItem("Pumps", True)
                             Else
                                 FORMGraphData.cmb_XTSTypes.AFTListSetSelectedItem("Compressors/Fans", True)
@@ -2587,7 +2587,7 @@ Friend Class GraphList_Form
                             FORMGraphData.cmb_XTSTypes.AFTListSetSelectedItem("Heat Exchangers", True)
                         Case JunctionTypeEnum.TANK
                             paramgroup = GetOutputParamGroupFromGroupNumber(OutputParamGroupEnum.paramGroupPmpTransient)
-                            If GetAppNumber() = 1 Then
+                            If GetAppNumber() = appNumbers.appNumberFathom Then
                                 FORMGraphData.cmb_XTSTypes.AFTListSetSelectedItem("Reservoir", True)
                             Else
                                 FORMGraphData.cmb_XTSTypes.AFTListSetSelectedItem("Tanks", True)

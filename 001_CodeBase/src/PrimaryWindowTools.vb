@@ -309,14 +309,14 @@ Partial Module PrimaryWindowTools
 
 
         ' These Visible settings are applied directly, without CheckToolVisible.
-        If GetAppNumber("") = 1 Then
+        If GetAppNumber("") = appNumbers.appNumberFathom Then
             FORMMDI.tb_Output_SuggestPump.Visible = True
             FORMMDI.tb_Database_SuggestPump.Visible = True
         Else
             FORMMDI.tb_Output_SuggestPump.Visible = False
             FORMMDI.tb_Database_SuggestPump.Visible = False
         End If
-        If GetAppNumber("") = 9 Or GetAppNumber("") = 20 Then
+        If GetAppNumber("") = appNumbers.appNumberImpulse Or GetAppNumber("") = appNumbers.appNumberXStream Then
             FORMMDI.tb_View_GenerateDisconnectScenario.Visible = False
         Else
             FORMMDI.tb_View_GenerateDisconnectScenario.Visible = True

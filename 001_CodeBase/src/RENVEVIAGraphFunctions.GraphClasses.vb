@@ -90,7 +90,7 @@ Partial Module RENVEVIAGraphFunctions
 			' Starts with a separator because the result is appended to other title text. Profile
 			' graphs return ", " even with no groups; any other graph type, or app numbers 1 and
 			' 6, get an empty string.
-			If GraphType = GraphTypeEnum.Profile And Not GetAppNumber() = 1 And Not GetAppNumber() = 6 Then
+			If GraphType = GraphTypeEnum.Profile And Not GetAppNumber() = appNumbers.appNumberFathom And Not GetAppNumber() = appNumbers.appNumberArrow Then
 				ProfilePipeString = ", "
 				Dim GroupNum As Integer = 0
 				For Each GroupName As String In ProfilePlotFlowPathByGroupName.Keys

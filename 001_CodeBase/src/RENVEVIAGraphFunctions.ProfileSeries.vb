@@ -68,7 +68,7 @@ Partial Module RENVEVIAGraphFunctions
             ElementsInSeries.Add(paramValEnum.paramValMin, New ProfileSeriesRawData)
             ' The Steady-State key must be added exactly when the series step below reads it
             ' (ShowSteadyState or IsSteadyApp). A missing key there throws KeyNotFoundException.
-            If ParamInfo.ShowSteadyState OrElse (Common_Mod.GetAppNumber = 1 Or Common_Mod.GetAppNumber = 6) And FORMMDI.AnalysisType = GlobalDeclarations.analysisTypeEnum.analysisTypeSteady Then ElementsInSeries.Add(paramValEnum.paramValSteadyState, New ProfileSeriesRawData)
+            If ParamInfo.ShowSteadyState OrElse (Common_Mod.GetAppNumber = appNumbers.appNumberFathom Or Common_Mod.GetAppNumber = appNumbers.appNumberArrow) And FORMMDI.AnalysisType = GlobalDeclarations.analysisTypeEnum.analysisTypeSteady Then ElementsInSeries.Add(paramValEnum.paramValSteadyState, New ProfileSeriesRawData)
         Else
             If Instruction.AnimateMode = RENVEVIAGraphInstruction_Standard.AnimationMode.Output Then
                 ElementsInSeries.Add(paramValEnum.paramValAnimateOutfile, New ProfileSeriesRawData)
@@ -88,7 +88,7 @@ Partial Module RENVEVIAGraphFunctions
         ' ========================================================================================
         ' Loop to create Profile object
         ' ========================================================================================
-        If Common_Mod.GetAppNumber <> 6 And Not (Common_Mod.GetAppNumber = 20 And FORMMDI.AnalysisType = GlobalDeclarations.analysisTypeEnum.analysisTypeSteady) Then
+        If Common_Mod.GetAppNumber <> appNumbers.appNumberArrow And Not (Common_Mod.GetAppNumber = appNumbers.appNumberXStream And FORMMDI.AnalysisType = GlobalDeclarations.analysisTypeEnum.analysisTypeSteady) Then
             ' -------------------------------------------------------------------
             ' Old Implementation objects by flow path are needed to void max/min date issues due to screen placement
             ' Need to sequence pipes based on selected junctions using old GraphSubs methods that return the pipe sections associated with the current
@@ -99,7 +99,7 @@ Partial Module RENVEVIAGraphFunctions
                 ' series are only built after the walk; no partial series are returned.
                 If PipeIndex = 0 Then Return ListOfProfileSeries
                 TotalPipeLen = xConversionFactor * TransOutFile.GetPipeInputValue(PipeIndex, CTransientOutput.PipeInputDataEnum.pipeinputLenTotFeet)
-                If Common_Mod.GetAppNumber = 1 OrElse Common_Mod.GetAppNumber = 9 AndAlso PipeObj(PipeIdx).NumLengthSegments > 1 AndAlso FORMMDI.AnalysisType = GlobalDeclarations.analysisTypeEnum.analysisTypeSteady Then
+                If Common_Mod.GetAppNumber = appNumbers.appNumberFathom OrElse Common_Mod.GetAppNumber = appNumbers.appNumberImpulse AndAlso PipeObj(PipeIdx).NumLengthSegments > 1 AndAlso FORMMDI.AnalysisType = GlobalDeclarations.analysisTypeEnum.analysisTypeSteady Then
                     If AddScenarioText Then
                         NumPipeSections = TransOutFile.GetPipeInputValue(PipeIndex, CTransientOutput.PipeInputDataEnum.pipeinputNumLenSegs)
                     Else
@@ -124,7 +124,7 @@ Partial Module RENVEVIAGraphFunctions
                 ' -----
                 ' Loop to get pipe output values
                 For SectionNum = 0 To NumPipeSections
-                    If Common_Mod.GetAppNumber = 6 Then
+                    If Common_Mod.GetAppNumber = appNumbers.appNumberArrow Then
                         PipeSecLen = TransOutFile.GetAxPointSingleValue(PipeInternalParameters.PIPE_INTERNAL_X, PipeIndex, SectionNum, 0.0F, TimeStep, ParamInfo.XUnits)
                     End If
                     If ns = 1 Then
@@ -139,7 +139,7 @@ Partial Module RENVEVIAGraphFunctions
                         CurrentTotalLength += TotalPipeLen
                         Length = CurrentTotalLength
                     Else
-                        If Common_Mod.GetAppNumber = 6 Then
+                        If Common_Mod.GetAppNumber = appNumbers.appNumberArrow Then
                             Length = PipeSecLen + CurrentTotalLength
                         Else
                             ' Segmented steady pipes use their cumulative segment lengths. When
@@ -426,7 +426,7 @@ Partial Module RENVEVIAGraphFunctions
                                               ElementsInSeries(paramValEnum.paramValMin).YData, ParamInfo, GraphTypeEnum.Profile, YAxisNum)
             If Not ParamInfo.ShowMin Then MinSeries.PlotSeries = False
             ListOfProfileSeries.Add(MinSeries)
-            Dim IsSteadyApp As Boolean = (Common_Mod.GetAppNumber = 1 Or Common_Mod.GetAppNumber = 6) And FORMMDI.AnalysisType = GlobalDeclarations.analysisTypeEnum.analysisTypeSteady
+            Dim IsSteadyApp As Boolean = (Common_Mod.GetAppNumber = appNumbers.appNumberFathom Or Common_Mod.GetAppNumber = appNumbers.appNumberArrow) And FORMMDI.AnalysisType = GlobalDeclarations.analysisTypeEnum.analysisTypeSteady
             If ParamInfo.ShowSteadyState OrElse IsSteadyApp Then
                 Dim SteadySeries As RENVEVIASeries
                 ' In steady-only apps the steady series is named after the parameter alone.

@@ -190,7 +190,7 @@ Partial Friend Class TransferPipeLayout_Form
                 S = ""
                 ' And binds tighter than Or, so this reads (app number 1 And XTS off) Or EPA type
                 ' Reservoir; an EPA reservoir always shows as "Reservoir".
-                If GetAppNumber(S) = 1 And XTSEnabled = False Or EPANetType = TransferEPA_Form.EPA_JunctionTypes.Reservoir Then
+                If GetAppNumber(S) = appNumbers.appNumberFathom And XTSEnabled = False Or EPANetType = TransferEPA_Form.EPA_JunctionTypes.Reservoir Then
                     TranslatePCFObjectType = "Reservoir"
                 Else
                     TranslatePCFObjectType = "Tank"

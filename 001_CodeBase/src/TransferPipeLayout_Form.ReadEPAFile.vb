@@ -87,7 +87,7 @@ Partial Friend Class TransferPipeLayout_Form
                         Dim Application As String = ""
                         ' A tank is counted for the warning only when GetAppNumber returns 1 and
                         ' XTS is off. The tank is still imported with the Tank type.
-                        If GetAppNumber(Application) = 1 And XTSEnabled = False Then
+                        If GetAppNumber(Application) = appNumbers.appNumberFathom And XTSEnabled = False Then
                             FiniteTanks += 1
                         End If
                     Case TransferEPA_Form.EPA_JunctionTypes.Reservoir

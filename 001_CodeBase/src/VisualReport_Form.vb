@@ -239,7 +239,7 @@ Partial Friend Class VisualReport_Form
         ' version; for example, Str(13) gives " 13".
         LBL_Directions.Text = "In Contoso " & GetAppNameFromNumber(GetAppNumber("")) & Str(GetAppVersion("")) & _
                    ", Visual Report is now incorporated into the Workspace through the Workspace Layers feature set."
-        If GetAppNumber("") = 9 Or GetAppNumber("") = 20 Then
+        If GetAppNumber("") = appNumbers.appNumberImpulse Or GetAppNumber("") = appNumbers.appNumberXStream Then
             LinkLBL_ViewBaseLayer.Text = "Output Parameters, Color Maps, Animations, and other Visual Report features can now be viewed directly on the Workspace with Layers. Click here to view Layer Settings for the All Objects Layer."
             ' The link must cover only the word "here". Inserting "Animations, " adds 12
             ' characters before it, so the link start moves from 127 (the designer text) to 127 +

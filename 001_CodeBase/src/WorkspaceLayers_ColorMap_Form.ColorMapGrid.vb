@@ -320,7 +320,7 @@ Partial Friend Class WorkspaceLayers_ColorMap_Form
         ' For application numbers other than 9 and 20, every parameter is added as a plain pipe
         ' entry, whatever GroupEnum says. Only 9 and 20 split transient parameters into Max and
         ' Min entries.
-        If GetAppNumber(Response) <> 9 And GetAppNumber(Response) <> 20 Then
+        If GetAppNumber(Response) <> appNumbers.appNumberImpulse And GetAppNumber(Response) <> appNumbers.appNumberXStream Then
             CMB_Parameter.AFTListAdd(ComponentData.PipeOutputParams(OutputConst).OutputCtrlName, OutputConst)
             ' The dictionary key must be exactly the text added to the combo box, because
             ' AutoColorMapRoutine looks the group up by the selected item's display text.

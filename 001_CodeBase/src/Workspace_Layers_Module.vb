@@ -2127,7 +2127,7 @@ Module Workspace_Layers_Module
                 DisplayTextSpecByLayer.Add(LayerID, New LayerDisplayTextSpecification(DisplayTextInputStringsByLayerID(LayerID).Item1, _
                                                                                       DisplayTextInputStringsByLayerID(LayerID).Item2, LayerID, OnConversion))
                 ' For app numbers 1 and 6, every transient group is removed from the loaded lists.
-                If GetAppNumber("") = 1 Or GetAppNumber("") = 6 Then
+                If GetAppNumber("") = appNumbers.appNumberFathom Or GetAppNumber("") = appNumbers.appNumberArrow Then
                     RemoveAllXTSTransientParams(DisplayTextSpecByLayer(LayerID))
                 End If
             End If
@@ -2540,7 +2540,7 @@ Module Workspace_Layers_Module
                 Return ParamID = 114
 
             Case OutputParamGroupEnum.paramGroupPipeTransient
-                If GetAppNumber("") = 1 Or GetAppNumber("") = 6 Then
+                If GetAppNumber("") = appNumbers.appNumberFathom Or GetAppNumber("") = appNumbers.appNumberArrow Then
                     Return ParamID = 114
                 Else
                     Return ParamID = 27

@@ -90,7 +90,7 @@ Public Class Workspace_Layers_Setup_Form
         Me.ACC_ScenarioComparison.Tag = CurrentControlEnum.ScenarioComparison
 
         'Check if a full app is present, Arrow or MOC, and change text for color map layer group and color map layer elem accordingly
-        If GetAppNumber("") = 9 Or GetAppNumber("") = 20 Then
+        If GetAppNumber("") = appNumbers.appNumberImpulse Or GetAppNumber("") = appNumbers.appNumberXStream Then
             Me.GRP_ColorMap.Text = "Color Map/Animation"
             Me.ACC_ColorMap.Text = "       Color Map/Animation"
         End If
