@@ -171,7 +171,7 @@ Module AFTAPI
                 Dim ResultsObtained As Boolean = False
                 Graphics.ClearOutputWindows(MainDiagramInfoIsReady, VRInfoIsReady, ScenarioDefined, AnalysisIsReady, ResultsObtained)
                 Workspace_Mod.InitializeProjectObjects()
-                If ProjectName.IndexOf(".asf") < 0 Then
+                If ProjectName.IndexOf(".asf") >= 0 Then
                 Else
                     Dialog_Mod.OpenNamedBuildFile()
                 End If

@@ -1251,6 +1251,21 @@ Public Class JobTests
         Assert.Equal(0.05!, PipeObj(1).ID)
     End Sub
 
+    ' The API's Open Existing Model reads a saved model like File, Open does.
+    <Fact>
+    Public Sub ApiOpensASavedModel()
+        BuildTwoPressureModel()
+        Dim ModelFile As String = TempFile("ApiOpen.aro")
+        Dialogs.AnswerFile(ModelFile)
+        FORMMDI.MNU_FileSaveAs()
+        Dim Api As New AFTAPI.AFTAPIService
+        Api.AFTAPICreateNewModel()
+        Assert.Equal(0, MaxPipeIndex)
+        Assert.Equal("", Api.AFTAPIOpenExistingModel(ModelFile))
+        Assert.Equal(1, MaxPipeIndex)
+        Assert.Equal(1000.0!, PipeObj(1).LengthTotal)
+    End Sub
+
     ' A dead end's sizing level (cost report only) is saved with the model and read back.
     <Fact>
     Public Sub SavedDeadEndKeepsItsSizingLevel()
