@@ -433,8 +433,8 @@ Partial Module Dialog
     Public Sub SaveOutputList(ByVal FileNum As Integer, ByVal List1 As AFTListBox)
         Dim i As Long
         With List1
-            For i = 0 To .AFTList.Count
-                Print(FileNum, .AFTList.Item(i))
+            For i = 0 To .AFTList.Count - 1
+                PrintLine(FileNum, .AFTList.Item(i).ToString)
             Next i
             Print(FileNum, "")
         End With
