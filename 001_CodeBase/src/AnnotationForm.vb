@@ -41,7 +41,8 @@ Friend Class AnnotationForm
   Private mvarEditAnnotList As CDynArray
   Public TempAnnotation As CAnnotation
   ''' <summary>
-  ''' Only ShowAnnotation assigns this (1 workspace, 2 visual report); manager edits leave it 0.
+  ''' ShowAnnotation assigns this (1 workspace, 2 visual report) and a single manager edit keeps the
+  ''' annotation's own; a global edit leaves it 0.
   ''' </summary>
   Private OwnerForm As Integer
 #End Region
@@ -291,6 +292,7 @@ Friend Class AnnotationForm
       mvarEditAnnotList.CopyArrayFrom(LocalList)
     Else
       CurrentGoAnnotation = AnnotationMgr(ObjIndex).GoAnnotation
+      OwnerForm = AnnotationMgr(ObjIndex).OwnerForm
       TempAnnotObj = AnnotationMgr(ObjIndex)
       MyBase.Text = "Edit Annotation"
       mvarFormUsageType = formusageEnum.formUsageManagerEdit
