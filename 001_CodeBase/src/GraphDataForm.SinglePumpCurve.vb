@@ -513,14 +513,14 @@ L2:
         WaitMessage = "Please wait for data to be reset."
         FormGraphCancel.DisplayStatus("", True)
 
-        JctObj(JctIdxSelectedPump).CopyMeFrom(JctHouseKeeping, 5)
+        If Not JctHouseKeeping Is Nothing Then JctObj(JctIdxSelectedPump).CopyMeFrom(JctHouseKeeping, 5)
         JctHouseKeeping = Nothing
         PumpConfig = Nothing
 
         With chklst_PvSControlValves
             For JIdx = 0 To .AFTList.Count - 1
                 jctx = JctIndexFromTag(chklst_PvSControlValves.AFTList.Item(JIdx).Value)
-                JctObj(jctx).CopyMeFrom(AllControlValvesOpen(JIdx + 1), 5)
+                If Not AllControlValvesOpen(JIdx + 1) Is Nothing Then JctObj(jctx).CopyMeFrom(AllControlValvesOpen(JIdx + 1), 5)
                 AllControlValvesOpen(JIdx + 1) = Nothing
             Next
         End With
