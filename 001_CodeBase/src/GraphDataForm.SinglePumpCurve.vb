@@ -531,6 +531,9 @@ L2:
 
         'Sort output variables by Tag
         SortOutputByTag()
+        ' Set again after the re-solve, so the caller sees the cancel or error whatever that run
+        ' left in ErrorFlag.
+        ErrorFlag = True
 
         Exit Sub
 

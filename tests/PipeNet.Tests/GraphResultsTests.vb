@@ -185,6 +185,33 @@ Public Class GraphResultsTests
         Assert.Empty(Dialogs.Messages)
     End Sub
 
+    ' The compressor curve against the system curve of J3 (as above), its Cancel clicked as the
+    ' status window opens: the run stops without an error box and draws nothing, the compressor
+    ' is a compressor again and the model is solved as it was.
+    <Fact>
+    Public Sub CancelledCompressorCurveStopsWithoutError()
+        BuildTwoPressureModel(15.0!)
+        AddCompressor(3, 0.5!, 0.04!)
+        RunAndShowGraphs()
+        Dim Cancel As EventHandler = Sub(s, e)
+                                         If FormGraphCancel.Visible Then FormGraphCancel.btnCancel.PerformClick()
+                                     End Sub
+        AddHandler FormGraphCancel.VisibleChanged, Cancel
+        With FORMGraphData
+            .tab_Specs.SelectedTabPage = .tab_PvS
+            .lst_PvSSinglePumps.SelectedIndex = 0
+            .opt_PvSFlowRangeUser.Checked = True
+            .txt_PvSFlowStart.Text = "0.0001"
+            .txt_PvSFlowEnd.Text = "0.0006"
+            .btn_Apply.PerformClick()
+        End With
+        RemoveHandler FormGraphCancel.VisibleChanged, Cancel
+        Assert.Empty(Dialogs.Messages)
+        Assert.Equal(0, FORMGraph.GRA_Data.Series.Count)
+        Assert.Equal(0, JctObj(JctIndexFromTag(3)).JPump.PumpType)
+        Assert.True(SolverConverged, SolverMessage)
+    End Sub
+
     ' Junction stagnation temperature, its parameter checked from the keyboard (selected, then
     ' space): adiabatic pipes keep the 68 deg. F of the supplies at every junction, plotted in the
     ' Output window's deg. F (not 527.67 deg. R), under the parameter's name (not "Series 0").
