@@ -653,6 +653,9 @@ L1:
 
         'Sort output variables by Tag
         SortOutputByTag()
+        ' Set again after the re-solve, so the caller sees the error whatever that run left in
+        ' ErrorFlag.
+        ErrorFlag = True
 
         Return AllSeries
 

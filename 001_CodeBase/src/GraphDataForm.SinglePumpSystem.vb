@@ -508,6 +508,9 @@ CleanUp:
         RunSolver(runsolverEnum.runsolverGraph, ErrorFlag, SolverStatusStr)
         COMPDATA.ScenarioMgr.UnarchiveOutput(1, False)
         SortOutputByTag()
+        ' Set again after the re-solve, so the caller sees the cancel whatever that run left in
+        ' ErrorFlag.
+        ErrorFlag = True
         Exit Function
 ErrorHandler:
         ErrorFlag = True
