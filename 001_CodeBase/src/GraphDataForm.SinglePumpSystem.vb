@@ -192,6 +192,9 @@ Partial Friend Class GraphDataForm
 
         ' Converts CompressorDP results into the chosen Y units.
         ConvertedSystemReading = UNITS.ConvertPressure(1, "", cmb_PvSYUnits.Text, -1)
+        ' Converts the station heads (dEGL and piping dH, in feet) into the chosen Y units, at the
+        ' density in the pump's first pipe.
+        PressMult = ConvertedSystemReading * SOLVMOD2.DensityStaticInPipe(JctObj(PumpJctNum).PipeIndex(1), 2, -1.0E+20) * COMPDATA.SystemData.Gravity * 0.0069444438888889
 
         If ShowItsCurves Then
             CurveExplanationString &= vbCr & "Pump operating point:"
