@@ -246,6 +246,9 @@ Partial Friend Class GraphDataForm
 			FactorSystemCurve(PumpIndex) = CSng(SOLVMOD2.DensityStaticInPipe(JctObj(PumpChartIndex(PumpIndex)).PipeIndex(1), 2, -1.0E+20))
 			GradeSystemCurve(PumpIndex) = CSng(FactorSystemCurve(PumpIndex) * COMPDATA.SystemData.Gravity * 0.0069444438888889)
 			PtOnCurvePumpSpeed(PumpIndex) = GetPumpSpeedLocal(PumpChartIndex(PumpIndex), False)
+			' One equal share, 1/N, as the composite pump curve takes it. The point count for the
+			' corrected curves divides by it times N.
+			PumpStationPercentOfTotalFlow(PumpIndex) = 1.0F / NumberOfLastPoint
 		Next PumpIndex
 		If FirstTimeThrough Then
 			LegString = "Curves shown as:"
