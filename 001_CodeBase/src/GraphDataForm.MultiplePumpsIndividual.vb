@@ -148,6 +148,8 @@ Partial Friend Class GraphDataForm
 
             ' what will the speed be that the pump is running?
             PumpSpeedArray(FlowIndex) = GetPumpSpeedLocal(JctIndexList(FlowIndex), False)
+            ' The pump's share of the flow: 1/N when the pumps share the range, all of it otherwise.
+            If GraphCurveType = 1 Then AfterMinQV(FlowIndex) = 1 / NumPumps Else AfterMinQV(FlowIndex) = 1
         Next
 
 
