@@ -513,14 +513,14 @@ L2:
         WaitMessage = "Please wait for data to be reset."
         FormGraphCancel.DisplayStatus("", True)
 
-        JctObj(JctIdxSelectedPump).CopyMeFrom(JctHouseKeeping, 5)
+        If Not JctHouseKeeping Is Nothing Then JctObj(JctIdxSelectedPump).CopyMeFrom(JctHouseKeeping, 5)
         JctHouseKeeping = Nothing
         PumpConfig = Nothing
 
         With chklst_PvSControlValves
             For JIdx = 0 To .AFTList.Count - 1
                 jctx = JctIndexFromTag(chklst_PvSControlValves.AFTList.Item(JIdx).Value)
-                JctObj(jctx).CopyMeFrom(AllControlValvesOpen(JIdx + 1), 5)
+                If Not AllControlValvesOpen(JIdx + 1) Is Nothing Then JctObj(jctx).CopyMeFrom(AllControlValvesOpen(JIdx + 1), 5)
                 AllControlValvesOpen(JIdx + 1) = Nothing
             Next
         End With
@@ -531,6 +531,9 @@ L2:
 
         'Sort output variables by Tag
         SortOutputByTag()
+        ' Set again after the re-solve, so the caller sees the cancel or error whatever that run
+        ' left in ErrorFlag.
+        ErrorFlag = True
 
         Exit Sub
 
@@ -650,6 +653,9 @@ L1:
 
         'Sort output variables by Tag
         SortOutputByTag()
+        ' Set again after the re-solve, so the caller sees the error whatever that run left in
+        ' ErrorFlag.
+        ErrorFlag = True
 
         Return AllSeries
 
