@@ -490,7 +490,7 @@ Partial Friend Class CJctReliefValve
                         Diam1RedFt = IDSolver
                         Diam1Ft = IDSolver
                         If JctObj(ParentIndex).NumberOfPipes >= 1 Then
-                            tempPipeIndex = WORKMOD.PipeIndexFromTag(JctObj(ParentJctIndex).PipeNumber(1))
+                            tempPipeIndex = WORKMOD.PipeIndexFromTag(JctObj(ParentIndex).PipeNumber(1))
                         End If
                         If JctObj(ParentIndex).NumberOfPipes = 2 Then
                             tempPipeIndex2 = WORKMOD.PipeIndexFromTag(JctObj(ParentIndex).PipeNumber(2))
