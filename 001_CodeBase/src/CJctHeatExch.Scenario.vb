@@ -130,6 +130,9 @@ Partial Friend Class CJctHeatExch
                     ' Only the counter field passes a nonzero NumMds to CompareDataString, since
                     ' it is zeroed on fields 1, 2 and 4 to 8.
                     NumMds = 0
+                    ' Field 2 is the loss type; the tube fields 31 to 47 are stored only for type
+                    ' 4. The scenario's value counts when given, else the parent's.
+                    If i = 2 Then LossDataVer = CInteger(If(Len(ScenarioValue) > 0, ScenarioValue, ParentValue), False)
                 End If
                 CompareDataString(ActionType, SelectionString, ScenarioValue, ParentValue, FieldDataSource, JctTypeDataSource, ScenarioField, ParentField, NumMds)
                 ' Origins are only recorded for ActionType 4, and only when the scenario value

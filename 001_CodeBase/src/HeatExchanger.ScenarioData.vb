@@ -104,6 +104,9 @@ Partial Friend Class HeatExchanger
 					' Only the counter field passes a non-zero NumToRead. This reset keeps a stale
 					' count from reaching CompareDataString.
 					NumToRead = 0
+					' Field 2 is the loss type; the tube fields 31 to 47 are stored only for type
+					' 4. The scenario's value counts when given, else the parent's.
+					If LoopCnt = 2 Then ItemCount = CInteger(If(Not String.IsNullOrEmpty(JctData), JctData, ParentData), False)
 				End If
 			End If
 			Call CompareDataString(ActionType, BuildJctTypeScenarioData, JctData, ParentData, ScenarioDataSource, JctTypeDataSource, SubEnd, SubStart, NumToRead)

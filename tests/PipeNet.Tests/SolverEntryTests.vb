@@ -828,4 +828,32 @@ Public Class SolverEntryTests
         Assert.InRange(PipeResults(1).Q, 4.94762 * 0.9999, 4.94762 * 1.0001)
     End Sub
 
+    ' A heat exchanger whose loss is its tubes' friction (its tube data in its record) with 7
+    ' thermal sections, in the base and in a child made by Create Child, where its heat rate is
+    ' 5: loading the base and then the child gives the child's heat rate with the tube length and
+    ' the sections that follow the tube data.
+    <Fact>
+    Public Sub ChildScenarioKeepsTheHeatExchangersTubeData()
+        Dim Manager As ScenarioMgrControl = WorkspaceScenarioTests.ModelWithAChild("Child", 3, Build:=
+            Sub()
+                Dim j As Integer = SolverTests.BuildJunctionModel(JunctionTypeEnum.HEAT_EXCH, 1)
+                With JctObj(j).JHeatExch
+                    .LossType = 4
+                    .TubeLengthPerPass = 12
+                    .NumThermalHexSections = 7
+                End With
+            End Sub)
+        JctObj(JctIndexFromTag(2)).JHeatExch.HeatRate = 5
+        Dim Tree As TreeView = Manager.TVW_Scenarios
+        Tree.SelectedNode = Tree.Nodes(0)
+        Manager.LoadSelectedScenario(Tree, True)
+        Assert.Equal(0!, JctObj(JctIndexFromTag(2)).JHeatExch.HeatRate)
+        Tree.SelectedNode = Tree.Nodes(0).Nodes(0)
+        Manager.LoadSelectedScenario(Tree, True)
+        With JctObj(JctIndexFromTag(2)).JHeatExch
+            Assert.Equal({5.0!, 12.0!, 7.0!}, {.HeatRate, .TubeLengthPerPass, CSng(.NumThermalHexSections)})
+        End With
+        Assert.Empty(Dialogs.Messages)
+    End Sub
+
 End Class
