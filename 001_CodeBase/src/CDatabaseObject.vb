@@ -854,7 +854,13 @@ Friend Class CDatabaseObject
         If InStr(DBInfoString, ",") = 0 Then
             'Old format: fixed width field data followed by the description
             FieldString = Left(DBInfoString, NUM_FIELDS30)
-            mvarDescription = Right(DBInfoString, Len(DBInfoString) - NUM_FIELDS30)
+            mvarDescription = Mid(DBInfoString, NUM_FIELDS30 + 1)
+            ' One status digit for each section. A 0 is passed over, as the new format leaves
+            ' such sections out, so they stay Unavailable until the file scan.
+            For Index = 1 To Len(FieldString)
+                FieldValue = CInteger(Mid(FieldString, Index, 1), False)
+                If FieldValue > 0 Then mvarFields(Index) = FieldValue
+            Next Index
             mvarDBCategory = dbcategoryEnum.dbcategoryEngineering
             mvarDBSourceType = dbsourcetypeEnum.dbsourcetypeNetwork
             mvarDBParentDesc = "None"

@@ -575,4 +575,25 @@ Public Class DatabaseImportTests
         Assert.DoesNotContain("Power", IO.File.ReadAllText(Db))
     End Sub
 
+    ' The INI's database connections holding the local user database in the old settings line,
+    ' without commas: a status digit for each of the first 15 sections (fluids and components
+    ' connected) and then the description. At the next start that database has its fluids and
+    ' components connected, its pipe materials not, and keeps its description.
+    <Fact>
+    Public Sub OldFormDatabaseLineConnectsItsSectionsAtStart()
+        Dim Ini As String = IO.File.ReadAllText(INI_FileName)
+        Dim Desc As String = COMPDATA.DatabaseObj(2).Description
+        Try
+            CloseMainWindow()
+            IO.File.WriteAllText(INI_FileName, Ini & vbCrLf & "[DATABASE CONNECTIONS]" & vbCrLf & "Number of Databases= 1" & vbCrLf & "Database1= 110000000000000" & Desc & vbCrLf)
+            OpenMainWindow()
+        Finally
+            IO.File.WriteAllText(INI_FileName, Ini)
+        End Try
+        With COMPDATA.DatabaseObj(2)
+            Assert.Equal(Desc, .Description)
+            Assert.Equal({True, True, False}, {.IsDBFieldConnected(1), .IsDBFieldConnected(2), .IsDBFieldConnected(3)})
+        End With
+    End Sub
+
 End Class
