@@ -190,6 +190,11 @@ Partial Friend Class CJctCommon
                     End If
 
                     k = RefStagDens / 1.4
+                    ' The choked gas flow of the valve, W = N6 Cv Y (Fk xT p1 rho1)^0.5 with Y 0.667,
+                    ' in lbm/h from psia and lbm/ft3 for N6 63.3, gives the CdA as W T0^0.5 / (P0
+                    ' times the sonic function); 144 turns that psia into lbf/ft2, so the CdA is in
+                    ' ft2 like the stored value.
+                    EnglishMetricRatio = 63.3 / 144.0#
                     StagSonicFunction = MachFunction(1.0#, RefStagDens, OutputZ, Me.OutputRg)
                     ' Abs keeps the square root defined for a negative stored temperature. A zero
                     ' pressure or sonic function here gives infinity or NaN rather than an error,
