@@ -68,6 +68,9 @@ Partial Module RENVEVIAGraphFunctions
             Dim NewPumpwork As New PvS_PumpWorkingData
             With NewPumpwork
                 .PumpIndex = JctIndexFromTag(PumpTag)
+                ' Density and head-to-pressure feed the conversion factors found below.
+                .RhoLocal = SOLVMOD2.DensityStaticInPipe(JctObj(.PumpIndex).PipeIndex(1), 2, -1.0E+20)
+                .HToP = .RhoLocal * SystemData.Gravity * 0.0069444438888889
                 .EndOfCurve = Instruction.GetPumpData(PumpTag).FlowEndOfCurve
                 .PumpAtEndOfCurve = False
 
@@ -347,6 +350,23 @@ Partial Module RENVEVIAGraphFunctions
                         End Select
 
                         PressureDrop += CDbl(-JctOutput(PumpCurveFactors(PumpId).PumpIndex))
+
+                        ' As for a single pump, the corrected head leaves out the pump station's
+                        ' own piping: it is the stagnation pressure rise from the station inlet to
+                        ' its outlet in psid, or the pump's own rise when the station is the pump alone.
+                        If ShowCompositeCorrectedCurve = True Then
+                            With PumpCurveFactors(PumpId)
+                                SolveMod.GetJctOutputVars(JctOutput, 6, "", 0, False, -1, False, 3, True)
+                                Dim StationdP As Double = -JctOutput(.PumpIndex)
+                                If .PumpStationInfo.InletJctIndex <> .PumpStationInfo.OutletJctIndex Or .PumpStationInfo.InletJctIndex <> .PumpIndex Then
+                                    SolveMod.GetJctOutputVars(JctOutput, If(.PumpStationInfo.InletJctIndex = .PumpIndex, 3, 4), "", 0, False, -1, False, 3, True)
+                                    Dim InletPressure As Double = JctOutput(.PumpStationInfo.InletJctIndex)
+                                    SolveMod.GetJctOutputVars(JctOutput, 3, "", 0, False, -1, False, 3, True)
+                                    StationdP = JctOutput(.PumpStationInfo.OutletJctIndex) - InletPressure
+                                End If
+                                PressureDropAdjusted += CSng(StationdP * .FactorDPFromPSID)
+                            End With
+                        End If
                     Next
 
                     'Can now go from pump base of all pressure in above "master" pump to system curve
@@ -369,6 +389,7 @@ Partial Module RENVEVIAGraphFunctions
                             'Parallel relatioship for pmmps
                         Case 1
                             NewPressureHead = PressureDrop / PumpCurveFactors.Count
+                            If ShowCompositeCorrectedCurve = True Then NewPressureHead_Corrected = PressureDropAdjusted / PumpCurveFactors.Count
                             GraphFlow = PumpFlow * PumpCurveFactors.Count
                             NewPressureHead = PressureDrop / PumpsRunning
                     End Select
