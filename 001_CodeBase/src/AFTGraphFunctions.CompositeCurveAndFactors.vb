@@ -171,7 +171,7 @@ Partial Module RENVEVIAGraphFunctions
     CheckPumpCurvesIdentical = True
     For Each SPTag In Instruction.PumpCurveSetByTag.Keys
       Dim JunctionIndex As Integer = JctIndexFromTag(SPTag)
-      If JctObj(JunctionIndex).JPump.PumpType <> PumpTypeEnum.PumpTypeCurve Or JctObj(JunctionIndex).JPump.CurrentConfig = 0 Then CheckPumpCurvesIdentical = False
+      If JctObj(JunctionIndex).JPump.PumpType <> PumpTypeEnum.PumpTypeCurve Or JctObj(JunctionIndex).JPump.CurrentConfig = 0 Then Return False
     Next
 
     'Get average flow
