@@ -193,8 +193,8 @@ Partial Module RENVEVIAGraphFunctions
                             PumpStationPipingLoss = PipingRawDataSet.GetInterpolatedValue(PumpData.FlowSplitFactor * NumberOfPumps * StartingCompIndepValue * PumpWorkingDict(tag).FactorFlowToMDot, 1, True, False, 0)
                             PumpWorkingDict(tag).DP = PumpWorkingDict(tag).DP - PumpStationPipingLoss * PumpWorkingDict(tag).FactorDPFromPSID
                             ' This stays zero unless the station features are enabled and
-                            ' ShowCorrected is set, so the corrected explanation then reports zero
-                            ' head.
+                            ' ShowCorrected is set, so the corrected explanation and curve then
+                            ' report zero head.
                             CorrectedCompositePumpHead += PumpWorkingDict(tag).DP
                             relationship = "  " & PumpTypeText & " Station Piping Loss = " & FormattedNumber(PumpStationPipingLoss, PumpStationPipingLoss, PumpStationPipingLoss, -1) &
                                    " psid (" & FormattedNumber(PumpStationPipingLoss * PumpWorkingDict(tag).FactorDPFromPSID, PumpStationPipingLoss * PumpWorkingDict(tag).FactorDPFromPSID, PumpStationPipingLoss * PumpWorkingDict(tag).FactorDPFromPSID, -1) &
@@ -246,7 +246,7 @@ Partial Module RENVEVIAGraphFunctions
                     PumpSeries.Add(ComPumpSeries)
                 End If
                 If ShowCorrected Then
-                    Dim CorPumpSeries = New RENVEVIASeries("", listx, listy, Nothing, GraphTypeEnum.PumpVsSystemCurve, 1)
+                    Dim CorPumpSeries = New RENVEVIASeries("", listx, listy2, Nothing, GraphTypeEnum.PumpVsSystemCurve, 1)
                     CorPumpSeries.Name = "Composite " & PumpTypeText & " Curve Corrected (All)"
                     PumpSeries.Add(CorPumpSeries)
                 End If
