@@ -388,8 +388,8 @@ Partial Friend Class AreaChangeForm
             End If
 
             ' Called a second time once the type option is set. ArrangeImages picks cone or abrupt
-            ' images from OPT_Type_Conical, and the direction from the ExpandContractType stored
-            ' by the first call.
+            ' images from OPT_Type_Conical, and the direction from the ExpandContractType it works
+            ' out again.
             If CurrentJctIndex > 0 Then Call SetConnectedPipeData()
 
             CMB_BaseAreaType.SelectedIndex = CMB_BaseAreaType.AFTListGetIndex(.BaseAreaType)
@@ -633,9 +633,6 @@ Partial Friend Class AreaChangeForm
             LBL_AreaRatioHeader.Text = "Area ratio (A1/A2):"
             LBL_AreaRatio.Text = "Undefined"
         Else
-            ' ArrangeImages runs before ExpandContractType is assigned below, so the image it
-            ' shows follows the value left by the previous call.
-            Call ArrangeImages()
             ' A contraction (2) needs the larger pipe to have a positive tag. Anything else, equal
             ' areas included, counts as an expansion (1).
             If (PipeTag1 > 0 And Pipe1Area > Pipe2Area) Or (PipeTag2 > 0 And Pipe2Area > Pipe1Area) Then
@@ -645,6 +642,7 @@ Partial Friend Class AreaChangeForm
                 ExpandContractType = 1
                 LBL_AreaRatioHeader.Text = "Area ratio (A1/A2):"
             End If
+            Call ArrangeImages()
             ' The ratio is always smaller over larger, so it never exceeds 1. Diameters of 2 ft
             ' and 4 ft give 3.1416/12.566 = "0.25"; equal pipes give "1.0".
             If Pipe1Area > Pipe2Area Then
