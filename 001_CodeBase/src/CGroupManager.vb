@@ -395,6 +395,7 @@ kNextGroup:
         Dim I As Integer
         Dim J As Integer
         Dim WorkingGroupName As String
+        Dim ConnectedIndex As Integer = -1
 
         If WorkingGroup > 0 Then
             WorkingGroupName = mvarGroup(WorkingGroup).GroupName
@@ -411,15 +412,15 @@ kNextGroup:
                         For J = 1 To mvarGroup(WorkingGroup).NumSubGroups
                             If mvarGroup(WorkingGroup).SubGroupName(J) = mvarGroup(I).GroupName Then
                                 .BindEnd()
-                                .SelectedItem = .AFTListGetIndex(mvarGroup(I).GroupName)
+                                ConnectedIndex = .AFTListGetIndex(mvarGroup(I).GroupName)
                             End If
                         Next
                     End If
                 End If
             Next I
             .BindEnd()
-            ' Runs last, so no item is left selected when the method returns.
-            .SelectedIndex = -1
+            ' Runs last, so only the group connected to the working group is left selected.
+            .SelectedIndex = ConnectedIndex
         End With
 
     End Sub

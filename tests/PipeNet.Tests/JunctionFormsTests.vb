@@ -1099,4 +1099,22 @@ Public Class JunctionFormsTests
         Assert.Equal(1.2!, JctObj(J).JOrifice.LossMultipliers.YValue(1, 3))
     End Sub
 
+    ' Groups A, B and C, with C a sub-group of A: the group name list filled for A leaves C, the
+    ' group connected to it, selected.
+    <Fact>
+    Public Sub GroupNameComboShowsTheSubGroupOfTheWorkingGroup()
+        BuildTwoPressureModel()
+        For Each Name As String In {"A", "B", "C"}
+            WkspGroups.AddGroup(Name)
+        Next Name
+        Dim A As Integer = WkspGroups.GetGroupNameIndex("A", CGroup.grouptypeEnum.grouptypeGeneral)
+        WkspGroups(A).AddSubGroup("C")
+        Dim Combo As New AFTComboBox
+        Using Owner As New Form
+            Owner.Controls.Add(Combo)
+            WkspGroups.FillGroupNameCombo(Combo, A)
+            Assert.Equal("C", Combo.Text)
+        End Using
+    End Sub
+
 End Class
