@@ -658,6 +658,7 @@ Partial Friend Class CPipe
                             LabelY = (0.5 * (mvarY(1) + mvarY(mGoPipe.RealLink.PointsCount))) - LabelHeight
                         Else
                             If mvarX(PipeMidpoint) < mvarX(1) Then
+                                LabelX = mvarX(PipeMidpoint)
                                 LabelY = mvarY(PipeMidpoint) - LabelHeight
                             Else
                                 LabelX = mvarX(PipeMidpoint) + DistBeyondX1X2

@@ -166,6 +166,23 @@ Public Class WorkspaceDisplayTests
         Assert.Equal(Drawing.Color.White.ToArgb(), Drawn(New Drawing.PointF((J2.X + J3.X) / 2, (J2.Y + J3.Y) / 2)).ToArgb())
     End Sub
 
+    ' A pipe P2 from J2 that runs straight down and is then bent left by 150 at its middle, as a
+    ' drag of its middle point leaves it: its label, in its default place, goes to the bend's X.
+    <Fact>
+    Public Sub BentPipeLabelGoesToTheBend()
+        BuildTwoPressureModel()
+        With New AFTAPI.AFTAPIService
+            Assert.Equal("", .AFTAPIAddJctByCoords(JunctionTypeEnum.BRANCH, 3, 400, 400))
+            Assert.Equal("", .AFTAPIAddPipe(2, 2, 3))
+        End With
+        AutoConnectAll(False)
+        Dim Link As Northwoods.Go.GoStroke = CType(PipeObj(2).GoPipe.RealLink, Northwoods.Go.GoStroke)
+        Dim First As Drawing.PointF = Link.GetPoint(0)
+        Link.SetPoints({First, New Drawing.PointF(First.X - 150, First.Y + 100), New Drawing.PointF(First.X, First.Y + 200)})
+        PipeObj(2).UpdateLabel(True)
+        Assert.Equal(First.X - 150, PipeObj(2).LabelX)
+    End Sub
+
     ' From the start, with no File, New: the base layer's options, New Pipe Thickness 7 and New
     ' Junction Size 150 %, OK: a branch J3 then dropped from the toolbox is drawn 48 x 48, and a pipe
     ' drawn with the pipe tool from J2 toward J3 7 wide (32 x 32 and 3 until the layer panel's Reload
