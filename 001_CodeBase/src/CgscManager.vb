@@ -447,7 +447,7 @@ ErrHandler:
                 'Jctupdate
                 Case Is = OBJ_TYPES.JUNCTION
                     With GoalObj(i)
-                        If .ObjectType = 0 Then
+                        If .ObjectType > 0 Then
                             ' Goal tags are stored as strings and compared through CInt. A
                             ' non-numeric tag raises an error and goes to ErrHandler.
                             If CInt(.Object1Tag) = OldTag Then
@@ -462,7 +462,7 @@ ErrHandler:
                     End With
                 Case Is = OBJ_TYPES.PIPE
                     With GoalObj(i)
-                        If .ObjectType > 0 Then
+                        If .ObjectType = 0 Then
                             If CInt(.Object1Tag) = OldTag Then
                                 .Object1Tag = ToSTR(NewTag)
                             End If
@@ -481,7 +481,7 @@ ErrHandler:
             Select Case ObjType
                 Case Is = OBJ_TYPES.PIPE
                     With VariableObj(i)
-                        If .ObjectTag = OldTag Then .ObjectTag = NewTag
+                        If .ObjectType = 0 And .ObjectTag = OldTag Then .ObjectTag = NewTag
                     End With
             End Select
         Next i

@@ -136,10 +136,11 @@ Partial Module Optimization
     Public Const UNDEFINED_INTEGER As Integer = -9999
 
     ''' <summary>
-    ''' Object kinds of the goal seek manager's tag lists.
+    ''' Object kinds of the goal seek manager's tag lists, as the junction and pipe numbers pass
+    ''' them (objtypesEnum).
     ''' </summary>
     Public Enum OBJ_TYPES
-        PIPE = 0
+        PIPE = 2
         JUNCTION = 1
     End Enum
 

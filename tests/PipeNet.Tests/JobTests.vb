@@ -829,6 +829,46 @@ Public Class JobTests
         Assert.True(WkspGroups(CInt(Grid.ColData(Col))).IsPipeInGroup(PipeObj(1).Number))
     End Sub
 
+    ' The goal seek rows of GoalSeekRaisesTheInletPressureUntilThePipeCarriesTheGoalFlow, then in
+    ' their windows J1 numbered 7 and back to 1, which leaves the goal on pipe 1, and P1 numbered
+    ' 5, which takes the goal to pipe 5 and leaves the variable on J1: the run meets the goal.
+    <Fact>
+    Public Sub GoalSeekGoalFollowsItsPipesNewNumber()
+        BuildTwoPressureModel()
+        FORMMDI.gscAccess = gscAccessEnum.gscAccessUse
+        Dialogs.Answer(Of GSCForm)(
+            Sub(f)
+                f.BTN_NewVariable.PerformClick()
+                f.TAB_Specs.SelectedTab = f.TAB_Goals
+                f.BTN_NewGoal.PerformClick()
+                f.GRD_Goals.TextMatrix(1, 6) = "0.0006"
+                f.GRD_Goals.TextMatrix(1, 7) = "lbm/sec"
+                f.BTN_OK.PerformClick()
+            End Sub)
+        FORMMDI.MNU_AnalysisGSC()
+        For Each Number As String In {"7", "1"}
+            Dialogs.Answer(Of PressureJctForm)(Sub(f)
+                                                   f.TXT_JctNumber.Text = Number
+                                                   f.BTN_OK.PerformClick()
+                                               End Sub)
+            FORMWorkspace.WorkspaceJctIndex = 1
+            OpenSpecWindow()
+            Assert.Equal("1", GSCManager.GoalObj(1).Object1Tag)
+        Next
+        Dialogs.Answer(Of PipeForm)(Sub(f)
+                                        f.TXT_PipeNumber.Text = "5"
+                                        f.BTN_OK.PerformClick()
+                                    End Sub)
+        FORMWorkspace.WorkspacePipeIndex = 1
+        OpenSpecWindow()
+        Assert.Equal("5", GSCManager.GoalObj(1).Object1Tag)
+        Assert.Equal(1, GSCManager.VariableObj(1).ObjectTag)
+        FORMMDI.MNU_AnalysisRun()
+        Assert.Empty(Dialogs.Messages)
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(PipeResults(1).Mdot, 0.000594, 0.000606)
+    End Sub
+
     <Fact>
     Public Sub GoalSeekRaisesTheInletPressureUntilThePipeCarriesTheGoalFlow()
         BuildTwoPressureModel()
