@@ -361,6 +361,10 @@ ErrHandler:
                 Next
         End Select
 
+        ' Each stored section holds the records ReadTransWHDesc counts: 2, or 4 with
+        ' cavitation, and 3 more with SSLFlag 2.
+        If CavitationModelUsed = 0 Then SecFactor = 2 Else SecFactor = 4
+        If SSLFlag = 2 Then SecFactor = SecFactor + 3
         SecIndex = SecIndex * SecFactor
         Return SecIndex
     End Function
