@@ -673,7 +673,7 @@ Friend Class CTagRegister
 
     Public Sub CleanUpDeletedTags(Optional ByRef FastCleanUp As Boolean = False)
         Dim n As Integer
-        Dim TagNum As Integer, Nxt As Integer
+        Dim TagNum As Integer, Nxt As Integer, k As Integer
         Dim PathName As String
 
         If EXE_Mode = True Then On Error Resume Next
@@ -691,12 +691,17 @@ Friend Class CTagRegister
                 Else
                     TagNum = 0
                 End If
+                ' The scenario that marked the tag deleted is cleaned up, which need not be the
+                ' current one. A tag with no mark uses the current scenario.
                 PathName = ScenarioMgr.CurrentPathName
+                For k = 1 To mvarTagNode(n).NumScenarios
+                    If Left(mvarTagNode(n)(k), 2) = "*!" Then PathName = Mid(mvarTagNode(n)(k), 3)
+                Next
                 ' Children and raw-data references are cleared while node n still holds this tag,
                 ' because DeleteTag below can remove or replace that node.
                 Call mvarTagNode(n).ClearDeletedChildren(RegisterType, PathName)
-                RawDataManager.RemoveAllReferencesOfTag(mvarTagNode(n).TagNumber, RegisterType, ScenarioMgr.CurrentNumber)
-                ' Only the current scenario is removed here. A tag still used by another scenario
+                RawDataManager.RemoveAllReferencesOfTag(mvarTagNode(n).TagNumber, RegisterType, ScenarioMgr.GetScenarioIndex(PathName))
+                ' Only that scenario is removed here. A tag still used by another scenario
                 ' stays linked, and the walk continues with the next tag.
                 Call DeleteTag(mvarTagNode(n).TagNumber, PathName, False)
                 ' DeleteTag may have moved the last physical node into slot n. The next node is
