@@ -137,11 +137,11 @@ Partial Module Optimization
 
     ''' <summary>
     ''' Object kinds of the goal seek manager's tag lists, as the junction and pipe numbers pass
-    ''' them (objtypesEnum).
+    ''' them.
     ''' </summary>
     Public Enum OBJ_TYPES
-        PIPE = 2
-        JUNCTION = 1
+        PIPE = objtypesEnum.objtypePipe
+        JUNCTION = objtypesEnum.objtypeJct
     End Enum
 
     ''' <summary>
