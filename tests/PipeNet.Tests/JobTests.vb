@@ -829,23 +829,12 @@ Public Class JobTests
         Assert.True(WkspGroups(CInt(Grid.ColData(Col))).IsPipeInGroup(PipeObj(1).Number))
     End Sub
 
-    ' The goal seek rows of GoalSeekRaisesTheInletPressureUntilThePipeCarriesTheGoalFlow, then in
-    ' their windows J1 numbered 7 and back to 1, which leaves the goal on pipe 1, and P1 numbered
-    ' 5, which takes the goal to pipe 5 and leaves the variable on J1: the run meets the goal.
+    ' The goal seek rows of GoalSeekRowsForTheGoalFlow, then in their windows J1 numbered 7 and
+    ' back to 1, which leaves the goal on pipe 1, and P1 numbered 5, which takes the goal to pipe 5
+    ' and leaves the variable on J1: the run meets the goal.
     <Fact>
     Public Sub GoalSeekGoalFollowsItsPipesNewNumber()
-        BuildTwoPressureModel()
-        FORMMDI.gscAccess = gscAccessEnum.gscAccessUse
-        Dialogs.Answer(Of GSCForm)(
-            Sub(f)
-                f.BTN_NewVariable.PerformClick()
-                f.TAB_Specs.SelectedTab = f.TAB_Goals
-                f.BTN_NewGoal.PerformClick()
-                f.GRD_Goals.TextMatrix(1, 6) = "0.0006"
-                f.GRD_Goals.TextMatrix(1, 7) = "lbm/sec"
-                f.BTN_OK.PerformClick()
-            End Sub)
-        FORMMDI.MNU_AnalysisGSC()
+        GoalSeekRowsForTheGoalFlow()
         For Each Number As String In {"7", "1"}
             Dialogs.Answer(Of PressureJctForm)(Sub(f)
                                                    f.TXT_JctNumber.Text = Number
@@ -871,10 +860,21 @@ Public Class JobTests
 
     <Fact>
     Public Sub GoalSeekRaisesTheInletPressureUntilThePipeCarriesTheGoalFlow()
+        GoalSeekRowsForTheGoalFlow()
+        FORMMDI.MNU_AnalysisRun()
+        Assert.Empty(Dialogs.Messages)
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(PipeResults(1).Mdot, 0.000594, 0.000606)
+        Assert.InRange(JctObj(JctIndexFromTag(1)).JPresKnown.PressureSolver, 14.81, 14.9)
+        Assert.InRange(GSCManager.GoalObj(1).GoalActualSolver, 0.000594, 0.000606)
+    End Sub
+
+    ' The two-pressure model and, in Analysis, Goal Seek and Control, the window's new rows: the
+    ' first assigned pressure's pressure (J1) as the variable and pipe P1's mass flow as the goal;
+    ' 6E-4 lbm/sec needs a higher inlet pressure than the 14.8 psia that carries 4.4E-4. Goal seek
+    ' is a licensed module: the test starts behind its check.
+    Private Shared Sub GoalSeekRowsForTheGoalFlow()
         BuildTwoPressureModel()
-        ' Goal seek is a licensed module: the test starts behind its check. Its window's new rows are
-        ' the first assigned pressure's pressure (J1) as the variable and pipe P1's mass flow as the
-        ' goal; 6E-4 lbm/sec needs a higher inlet pressure than the 14.8 psia that carries 4.4E-4.
         FORMMDI.gscAccess = gscAccessEnum.gscAccessUse
         Dialogs.Answer(Of GSCForm)(
             Sub(f)
@@ -886,12 +886,6 @@ Public Class JobTests
                 f.BTN_OK.PerformClick()
             End Sub)
         FORMMDI.MNU_AnalysisGSC()
-        FORMMDI.MNU_AnalysisRun()
-        Assert.Empty(Dialogs.Messages)
-        Assert.True(SolverConverged, SolverMessage)
-        Assert.InRange(PipeResults(1).Mdot, 0.000594, 0.000606)
-        Assert.InRange(JctObj(JctIndexFromTag(1)).JPresKnown.PressureSolver, 14.81, 14.9)
-        Assert.InRange(GSCManager.GoalObj(1).GoalActualSolver, 0.000594, 0.000606)
     End Sub
 
 
