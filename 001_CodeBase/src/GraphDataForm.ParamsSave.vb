@@ -244,8 +244,8 @@ Partial Friend Class GraphDataForm
                     Else
                         .FlowRateStart = 0
                     End If
-                    If IsNumeric(.FlowRateEnd) Then
-                        .FlowRateEnd = txt_StartTimeForce.Text
+                    If IsNumeric(txt_Stoptimeforce.Text) Then
+                        .FlowRateEnd = txt_Stoptimeforce.Text
                     Else
                         .FlowRateEnd = 0
                     End If
