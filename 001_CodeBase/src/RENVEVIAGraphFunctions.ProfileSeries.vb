@@ -538,6 +538,9 @@ Partial Module RENVEVIAGraphFunctions
 
             Case paramValEnum.paramValMax, paramValEnum.paramValMin
                 MaxMin = If(ValueType = paramValEnum.paramValMax, GlobalDeclarations.MaxMinEnum.MaxFlag, GlobalDeclarations.MaxMinEnum.MinFlag)
+                ' The largest or smallest value over all times at the pipe's inlet (section 0) or outlet.
+                Dim SS As Integer = If(PipeSection = 0, PipeProfileParameters(ParamID).InletPipeOutputType, PipeProfileParameters(ParamID).OutletPipeOutputType)
+                FirstPair = TransOutFile.GetMaxMinValue(TransObjTypeEnum.TransObjTypePipe, FilePipeIndex, SS, MaxMin)
 
         End Select
 
