@@ -54,7 +54,7 @@ Partial Module RENVEVIAGraphFunctions
 					pipeStation = TransOutFile.PipeNumComputeSec(TransOutFile.GetObjIndexFromTag(TransObjTypeEnum.TransObjTypePipe, pipeNum))
 				End If
 
-				Dim Temp(1) As Single
+				Dim Temp(NumPoints) As Single
 				Dim tValueY(NumPoints) As Single
 				' Captured after the outlet substitution so the label shows the station actually
 				' read.
