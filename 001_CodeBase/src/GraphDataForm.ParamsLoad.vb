@@ -877,8 +877,8 @@ Partial Friend Class GraphDataForm
                     Else
                         opt_XTSTimeRange_UserSpecified.Checked = True
                     End If
-                    txt_PvSFlowStart.Text = CStr(DataGraphSet.FlowRateStart)
-                    txt_PvSFlowEnd.Text = CStr(DataGraphSet.FlowRateEnd)
+                    txt_XTSTimeRangeStart.Text = CStr(DataGraphSet.FlowRateStart)
+                    txt_XTSTimeRangeStop.Text = CStr(DataGraphSet.FlowRateEnd)
 
                     cmb_XTSParameterFilter.SelectedIndex = DataGraphSet.ParameterFilter
                     ' The parameter list is refilled for the restored filter before the saved

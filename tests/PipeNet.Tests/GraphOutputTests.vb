@@ -311,6 +311,55 @@ Public Class GraphOutputTests
         Assert.InRange(Lines(1).Points(0).Values(0), 0.003245 * 0.99, 0.003245 * 1.01)
     End Sub
 
+    ' RunBranchModel as a time simulation (0 to 1 s by 0.5 s), pipe 1's Mass Flow Rate graphed
+    ' against time from 0.5 to 1 s (user specified) and kept as Flow, the time boxes then typed
+    ' over with 0 and 0.5, and Flow opened again from the graph list: its boxes read its own 0.5
+    ' and 1 s, and its line starts at 0.5 s (the time steps 0.5 and 1 s).
+    <Fact>
+    Public Sub GraphAgainstTimeOpenedFromTheListTakesItsOwnTimes()
+        RunBranchModel()
+        XTSEnabled = True
+        Try
+            Dialogs.Answer(Of TransientControlForm)(Sub(f)
+                                                       f.TXT_StopTime.Text = "1"
+                                                       f.TXT_TimeStep.Text = "0.5"
+                                                       f.BTN_OK.PerformClick()
+                                                   End Sub)
+            FORMMDI.MNU_AnalysisTime()
+            FORMMDI.MNU_AnalysisRun()
+            FORMMDI.SetActiveForm(FormGraphTabber)
+            FORMMDIControls.tabTop.SelectedTabPage = FORMMDIControls.tbGraphList
+            Dim Start As Date = Now
+            While FormGraphGuide Is Nothing AndAlso Now < Start.AddSeconds(5)
+                Application.DoEvents()
+            End While
+            With FORMGraphData
+                .tab_Specs.SelectedTabPage = .tab_XTS
+                .chklst_XTSObjects.SetItemChecked(0, True)
+                .opt_XTSTimeRange_UserSpecified.Checked = True
+                .txt_XTSTimeRangeStart.Text = "0.5"
+                .txt_XTSTimeRangeStop.Text = "1"
+                .btn_Apply.PerformClick()
+                Dialogs.Answer(Of NameForm)(Sub(f)
+                                                f.TXT_Name.Text = "Flow"
+                                                f.DialogResult = DialogResult.OK
+                                            End Sub)
+                FORMMenus.tb_gr_Create.PerformClick()
+                .txt_XTSTimeRangeStart.Text = "0"
+                .txt_XTSTimeRangeStop.Text = "0.5"
+                With FORMMDI.GraphList.lst_Current
+                    .SelectedNode = .Nodes(0).Nodes.Cast(Of TreeNode)().Single(Function(n) n.Text = "Flow")
+                    GetType(TreeView).GetMethod("OnNodeMouseDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(FORMMDI.GraphList.lst_Current, {New TreeNodeMouseClickEventArgs(.SelectedNode, MouseButtons.Left, 2, 0, 0)})
+                End With
+                Assert.Equal({"0.5", "1"}, {.txt_XTSTimeRangeStart.Text, .txt_XTSTimeRangeStop.Text})
+            End With
+        Finally
+            XTSEnabled = False
+            TransOutFile.CloseFile(False)
+        End Try
+        Assert.Equal(0.5, FORMGraph.GRA_Data.Series(0).Points(0).NumericalArgument, 3)
+    End Sub
+
     ' Mass flow along pipes 1 and 2: 0.0119 lbm/s over the first 1000 ft, 0.0031 lbm/s over the next.
     <Fact>
     Public Sub GraphSetMadeSelectedAndAppliedAfterTheStart()
