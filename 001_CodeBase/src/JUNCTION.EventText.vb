@@ -94,10 +94,12 @@ Partial Module JUNCTION
             If IsAutomatedSizingUsedAny() Then
 
                 ' When automated sizing is used with a non-monetary objective, the list holds only
-                ' this one notice and no cost details follow.
+                ' this one notice and no cost details follow. BindEnd runs before the early exit so
+                ' BindStart and BindEnd stay paired.
                 If Optimization.OptimizationData.ObjectiveCategory <> optobjCategoryEnum.optobjCatMonetary Then
 
                     LocalList.AFTListAdd("***** Engineering Parameters Calculated Internally *****", -1)
+                    LocalList.BindEnd()
 
                     Exit Sub
 

@@ -1044,4 +1044,22 @@ Public Class AnalysisSetupTests
         Assert.Equal("Area=meters2;Density=kg/m3", Shown)
     End Sub
 
+    ' Automated sizing with an engineering objective: J1's window lists on its cost tab only the
+    ' notice that the engineering parameters are calculated internally (the list stayed empty).
+    <Fact>
+    Public Sub JunctionCostListUnderAnEngineeringObjectiveShowsItsNotice()
+        BuildTwoPressureModel()
+        FORMMDI.APS_ANS_SizingMode = aps_ans_sizingmodeEnum.aps_ans_sizingmodeNetwork
+        OptimizationData.ObjectiveCategory = optobjCategoryEnum.optobjCatEngineering
+        Dim Listed As String() = Nothing
+        Dialogs.Answer(Of PressureJctForm)(Sub(f)
+                                               Listed = f.LST_CostsInfo.Items.Cast(Of Object).Select(Function(i) f.LST_CostsInfo.GetItemText(i)).ToArray()
+                                               f.BTN_Cancel.PerformClick()
+                                           End Sub)
+        FORMWorkspace.WorkspaceJctIndex = JctIndexFromTag(1)
+        OpenSpecWindow()
+        Assert.Equal({"***** Engineering Parameters Calculated Internally *****"}, Listed)
+    End Sub
+
+
 End Class
