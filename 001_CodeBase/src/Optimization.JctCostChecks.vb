@@ -6,7 +6,8 @@ Partial Module Optimization
     ''' Attaches cost items to every junction that needs them, then checks that each monetary
     ''' objective cost type is covered. Returns 0 normally and -31 when the user cancels the dialog.
     ''' JctIndexFromRow maps rows 1 to MaxJctIndex to junction indices. When ShowInfoForm is False,
-    ''' the missing-cost lines go into IF1's list and no dialog is shown.
+    ''' the missing-cost lines go into IF1's list and from it to the batch run's log; no dialog is
+    ''' shown.
     ''' </summary>
     Public Function SetAndCheckJctCosts(ByRef JctIndexFromRow() As Integer, ByRef ShowInfoForm As Boolean) As Integer
 
@@ -425,6 +426,9 @@ Partial Module Optimization
                     For dbnum = 1 To cnt
                         .LST_Info.AFTListAdd(CostSettingCounted(dbnum))
                     Next dbnum
+                    ' No dialog is shown (a batch run), so the lines go to the batch run's log.
+                    .LBL_Header.Text = "The following junction names do not have the required cost data:"
+                    .PrintFormToBatchLog()
                 End With
             End If
         End If

@@ -1646,4 +1646,32 @@ Public Class JobTests
         Assert.Equal(120, Toolbox.Width)
     End Sub
 
+    ' A batch run of a saved model whose J1 is in the cost report, with the material cost
+    ' calculated and no cost database: its results list J1 as lacking the material cost, as a run
+    ' from the main window shows it (the lines went into a window that was never shown).
+    <Fact>
+    Public Sub BatchRunListsTheJunctionsWithoutCostData()
+        BuildTwoPressureModel()
+        FORMMDI.MNU_Analysis_CostCalc(optlevelEnum.optlevelCostReportOnly)
+        CostSettings.CostLevel = 2
+        CostSettings.CostDataType = optobjCategoryEnum.optobjCatMonetary
+        CostSettings.NumCostTypes = 1
+        CostSettings.CostType(1) = optobjCostTypeEnum.optobjCostTypeMaterial
+        JctObj(JctIndexFromTag(1)).JPresKnown.OptimizeFlag = optlevelEnum.optlevelCostReportOnly
+        Dim ModelFile As String = TempFile("BatchCosts.aro")
+        Dialogs.AnswerFile(ModelFile)
+        FORMMDI.MNU_FileSaveAs()
+        Dim Log As String() = Nothing
+        Dialogs.Answer(Of BatchManagerForm)(
+            Sub(frm)
+                frm.LST_Models.Items.Add(ModelFile)
+                frm.BTN_Run.PerformClick()
+                Log = frm.LST_Log.Items.Cast(Of String).ToArray()
+                frm.BTN_Close.PerformClick()
+            End Sub)
+        FORMMDI.MNU_FileBatch()
+        Assert.Contains(Log, Function(l) l.Contains("J1") AndAlso l.EndsWith(" - Material"))
+    End Sub
+
+
 End Class
