@@ -363,6 +363,7 @@ ExitFunction:
                     With COMPDATA.PipeMaterialList(MaterialIndex).PipeSize(SizeIndex).PipeType(TypeIndex)
 
                         NumAvail = .NumInsulationDataSets(-1, -1)
+                        ReDim NameList(NumAvail)
                         For i = 1 To NumAvail
                             NameList(i) = .InsulationDescription(i) & .InsulationDatabaseNameAppend(i)
                         Next i

@@ -566,4 +566,37 @@ Public Class PipeFormsTests
         Assert.InRange(CSng(Shown), 0.16666!, 0.16668!)
     End Sub
 
+    ' A pipe of the first material, size and type, whose type carries one insulation data set
+    ' (Foam, of database "Test DB", 1 inch) and no custom insulation exists: insulation from the
+    ' material database chosen in its window shows that set again when the window is reopened (the
+    ' names went into a list as long as the custom insulations: index out of range).
+    <Fact>
+    Public Sub InsulationFromThePipeTypesDataSetShowsAgain()
+        BuildTwoPressureModel()
+        Dim Steel As CPipeMaterial = PipeMaterialList(1)
+        Steel.PipeSize(1).PipeType(1).AddInsulationModels("0,M,S,T,1,inches,0,inches,10,None,0,1,Foam,1,Foam,Test DB,1,inches", 1)
+        With PipeObj(1)
+            .Material = Steel.Name
+            .Size = Steel.PipeSize(1).Name
+            .MaterialType = Steel.PipeSize(1).PipeType(1).Name
+        End With
+        Dim Shown As String = Nothing
+        Dialogs.Answer(Of PipeForm)(Sub(frm)
+                                        frm.CMB_InsulationType.SelectedIndex = 1
+                                        frm.CMB_InsulationDataSource.SelectedIndex = frm.CMB_InsulationDataSource.FindStringExact("Material Database")
+                                        frm.BTN_OK.PerformClick()
+                                    End Sub)
+        Dialogs.Answer(Of PipeForm)(Sub(frm)
+                                        Shown = frm.CMB_InsulationDataSource.Text & ": " & frm.CMB_InsulationDataName.Text
+                                        frm.BTN_Cancel.PerformClick()
+                                    End Sub)
+        FORMWorkspace.WorkspacePipeIndex = 1
+        OpenSpecWindow()
+        FORMWorkspace.WorkspacePipeIndex = 1
+        OpenSpecWindow()
+        Assert.Empty(Dialogs.Messages)
+        Assert.Equal("Material Database: Foam (Test DB)", Shown)
+    End Sub
+
+
 End Class
