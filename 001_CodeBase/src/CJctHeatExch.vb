@@ -92,11 +92,12 @@ Partial Class CJctHeatExch
 
 
                 ' A reference density only applies to variable and schedule losses. Any type other
-                ' than these two adds no row.
+                ' than these three adds no row.
                 Select Case RefDensityType
                     Case refdensityEnum.NoCorrection
                         'No density correction needed in calculations
                         RowEnabled = CommonControls.AddGEGridRow(GEGrid, "Reference Density", "No Correction", 0, 132, "")
+                    Case refdensityEnum.WaterAtSTP
                         RowEnabled = CommonControls.AddGEGridRow(GEGrid, "Reference Density", "Water @STP", 0, 132, "")
                     Case refdensityEnum.UserSpecified
                         RowEnabled = CommonControls.AddGEGridRow(GEGrid, "Reference Density", "User Specified (" & _

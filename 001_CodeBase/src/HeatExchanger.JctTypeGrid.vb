@@ -117,12 +117,14 @@ Partial Friend Class HeatExchanger
                     End If
 
 
-                    ' Only the two listed reference density types add rows. Any other value leaves
+                    ' Only the three listed reference density types add rows. Any other value leaves
                     ' the reference density out.
                     Select Case RefDensityType
                         Case refdensityEnum.NoCorrection 'No reference density. Just fill with field.
                             GridField = "Reference Density" : GridValue = "No Correction" : GridCol = 0 : GridHead = 132
                             GridStr = AddCheckBoxGridRow(GEGrid, GridField, GridValue, GridCol, GridHead, "", False, "")
+
+                        Case refdensityEnum.WaterAtSTP
                             GridField = "Reference Density" : GridValue = "Water @STP" : GridCol = 0 : GridHead = 132
                             GridStr = AddCheckBoxGridRow(GEGrid, GridField, GridValue, GridCol, GridHead, "", False, "")
 

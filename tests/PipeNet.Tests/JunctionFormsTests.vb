@@ -1117,4 +1117,34 @@ Public Class JunctionFormsTests
         End Using
     End Sub
 
+    ' Same As in a heat exchanger window, from the only other heat exchanger, shows that one's
+    ' data: its variable loss corrected to water at standard conditions gives one Reference
+    ' Density row, Water @STP.
+    <Fact>
+    Public Sub HeatExchangerCopyWindowShowsAWaterReferenceDensity()
+        BuildTwoPressureModel()
+        Dim J As Integer = AddJunctionBetween(JunctionTypeEnum.HEAT_EXCH)
+        Dim Api As New AFTAPI.AFTAPIService
+        Assert.Equal("", Api.AFTAPIAddJctByCoords(JunctionTypeEnum.HEAT_EXCH, 4, 700, 300))
+        With JctObj(JctIndexFromTag(4)).JHeatExch
+            .LossType = 2
+            .RefDensityType = refdensityEnum.WaterAtSTP
+        End With
+        Dim Shown As New List(Of String)
+        Dialogs.Answer(Of HexForm)(Sub(f)
+                                       f.CMB_SameAs.SelectedIndex = 0
+                                       f.BTN_Cancel.PerformClick()
+                                   End Sub)
+        Dialogs.Answer(Of PipeSameAsForm)(Sub(f)
+                                              With f.GRD_SpecificPipeChanges
+                                                  For Row As Integer = 0 To .Rows - 1
+                                                      If .TextMatrix(Row, 3) = "Reference Density" Then Shown.Add(.TextMatrix(Row, 4))
+                                                  Next
+                                              End With
+                                              f.BTN_Cancel.PerformClick()
+                                          End Sub)
+        OpenJunctionWindow(J)
+        Assert.Equal({"Water @STP"}, Shown)
+    End Sub
+
 End Class
