@@ -2574,7 +2574,7 @@ Module PIPEMod
 									CurIndex = 2
 
 									localXindex = .AddXYData(XArray(1), YArray(1), 1, 0, False)
-									localXindex = .AddXYData(XArray(1), 0.0!, localXindex, 0, False)
+									localXindex = .AddXYData(XArray(1), 0.0!, 2, localXindex, False)
 							End Select
 
 							XInterp(1) = XArray(CurIndex - 1)

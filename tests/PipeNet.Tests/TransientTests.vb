@@ -895,4 +895,26 @@ Public Class TransientTests
         FORMMDI.MNU_AnalysisRun()
     End Sub
 
+    ' A slurry's NSL curve (ft/s against ft/100 ft) scaled from a 0.5 ft pipe to a 1 ft one, its
+    ' first row an outer point (1 ft/s, 8 ft/100 ft) ahead of two inner ones (2, 4 and 4, 6): the
+    ' outer point scales with the diameter, 1 x 1/0.5 = 2 ft/s and 8 x 0.5/1 = 4 ft/100 ft, and
+    ' comes first, flagged 0, ahead of the transition point and the two inner points.
+    <Fact>
+    Public Sub ScaledSlurryCurveStartsWithItsOuterPointFlaggedZero()
+        Dim Base As New CRawDataSet
+        Base.ResetNumYGroups(2)
+        Base.XUnits = "feet/sec"
+        Base.YUnits(1) = "ft/100 ft"
+        Base.YUnits(2) = "None"
+        For Each P As Single() In {New Single() {1, 8, -1}, New Single() {2, 4, 1}, New Single() {4, 6, 1}}
+            Base.AddXYData(P(0), P(2), 2, Base.AddXYData(P(0), P(1), 1, 0))
+        Next
+        Dim Scaled As CRawDataSet = Nothing
+        NSLCalcScaledCurve(0.5, Base, 1, Scaled, 70)
+        Assert.Equal(4, Scaled.NumDataPoints)
+        Assert.Equal(2.0!, Scaled.XValue(1))
+        Assert.InRange(Scaled.YValue(1, 1), 3.9999!, 4.0001!)
+        Assert.Equal(0.0!, Scaled.YValue(1, 2))
+    End Sub
+
 End Class
