@@ -910,7 +910,7 @@ Friend Class SelectSpecialForm
 
                     Case subselectiontypeEnum.subselectionPipeLinking
                         pipelinktype = CMB_Units.AFTListSelectedValue
-                        If pipelinktype = 0 Then Exit Sub
+                        If pipelinktype < 0 Then Exit Sub
 
                     Case subselectiontypeEnum.subselectionPipeMaterial 'Pipe Materials
 

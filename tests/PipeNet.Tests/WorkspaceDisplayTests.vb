@@ -486,6 +486,34 @@ Public Class WorkspaceDisplayTests
         Return BaseLayerOptions(0).UC_ColorMap
     End Function
 
+    ' Pipe 1 a link basis and its pasted copy, pipe 2, linked to nothing, with automatic sizing on;
+    ' the base layer's options, Special for the pipes: Pipe Input Properties, Pipe Linking, No
+    ' Linking and Select Pipes ticks pipe 2 alone.
+    <Fact>
+    Public Sub SelectSpecialTicksThePipesWithNoLink()
+        BuildTwoPressureModel()
+        FORMMDI.MNU_EditSelectAll()
+        Clipboard.Clear()
+        FORMMDI.MNU_EditCopy()
+        FORMMDI.MNU_EditPaste(WORKMOD.ProcessClipStrOffsetEnum.AvailableSpace)
+        PipeObj(1).LinkData = -1
+        FORMMDI.APS_ANS_SizingMode = aps_ans_sizingmodeEnum.aps_ans_sizingmodeNetwork
+        Dim Setup As Workspace_Layers_Setup_Form = BaseLayerOptions()
+        Dim Ticked As String = Nothing
+        Dialogs.Answer(Of SelectSpecialForm)(Sub(f)
+                                                 f.BTN_SelectPipes_None.PerformClick()
+                                                 f.CMB_SelectionType.SelectedIndex = f.CMB_SelectionType.AFTListGetIndex("Pipe Input Properties")
+                                                 f.CMB_SubSelectionType.SelectedIndex = f.CMB_SubSelectionType.AFTListGetIndex("Pipe Linking")
+                                                 f.CMB_Units.SelectedIndex = f.CMB_Units.AFTListGetIndex("No Linking")
+                                                 f.BTN_Select_Pipes.PerformClick()
+                                                 Ticked = String.Join(",", Enumerable.Range(0, f.LST_ShowPipes.Items.Count).Where(Function(i) f.LST_ShowPipes.GetItemChecked(i)).Select(Function(i) PipeObj(f.LST_ShowPipes.AFTList(i).Value).Number))
+                                                 f.BTN_Cancel.PerformClick()
+                                             End Sub)
+        Setup.UC_PipeJunctions.tb_PipesSpecial.PerformClick()
+        Setup.BTN_OK.PerformClick()
+        Assert.Equal("2", Ticked)
+    End Sub
+
     ' The base layer's options (or, Root 0, the first colour map layer's), opened by a click on
     ' its options cell on the layers tab.
     Private Shared Function BaseLayerOptions(Optional ByVal Root As Integer = 1) As Workspace_Layers_Setup_Form
