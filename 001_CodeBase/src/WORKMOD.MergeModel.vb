@@ -576,7 +576,7 @@ NotAFTFile:
         Cursor.Current = Cursors.Default
         LongMsg = "An unknown error occurred during the merge process. Merge not performed."
         MsgBox(LongMsg, MsgBoxStyle.Exclamation, AFTAppName)
-        Resume NoFiles
+        GoTo NoFiles
     End Sub
 
 End Module

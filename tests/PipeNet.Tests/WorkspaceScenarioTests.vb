@@ -24,6 +24,21 @@ Public Class WorkspaceScenarioTests
         Assert.Empty(Dialogs.Messages)
     End Sub
 
+    ' File, Merge of the sample model (three junctions, two pipes) with its pipes' heading taken
+    ' out: the merge stops with its message and the model keeps its own two junctions and pipe.
+    <Fact>
+    Public Sub MergeOfAFileWithoutPipesAddsNothing()
+        BuildTwoPressureModel()
+        Dim Sample As String = IO.Path.Combine(IO.Path.GetDirectoryName(GetType(MDI_Form).Assembly.Location), "Sample.aro")
+        Dim NoPipes As String = TempFile("NoPipes.aro")
+        IO.File.WriteAllText(NoPipes, IO.File.ReadAllText(Sample).Replace("[PIPES -- SCENARIO #1 -- Base Scenario]", ""))
+        Dialogs.AnswerFile(NoPipes)
+        FORMMDI.MNU_FileMerge()
+        Assert.Equal({"An unknown error occurred during the merge process. Merge not performed."}, Dialogs.Messages)
+        Assert.Equal(2, MaxJctIndex)
+        Assert.Equal(1, MaxPipeIndex)
+    End Sub
+
     ' The scenario manager's Create Child, Load, Rename and Delete: a change made in the child
     ' stays in the child.
     <Fact>
