@@ -346,8 +346,7 @@ Friend Class PrintSpecialForm
         CHK_PrintGrid.CheckState = System.Windows.Forms.CheckState.Unchecked
 
         FormActive = Nothing
-        Dim TempForm As New PrintSpecialForm
-        TempForm.ShowDialog(Me)
+        Me.ShowDialog(FORMMDI)
 
     End Sub
 
@@ -392,8 +391,7 @@ Friend Class PrintSpecialForm
         CHK_PrintGrid.CheckState = System.Windows.Forms.CheckState.Unchecked
 
         FormActive = Nothing
-        Dim TempForm As New PrintSpecialForm
-        TempForm.ShowDialog(Me)
+        Me.ShowDialog(FORMMDI)
 
     End Sub
 

@@ -140,4 +140,20 @@ Public Class PrintTests
         End Using
     End Sub
 
+    ' The workspace's Copy Graphic window (ShowCopy): the window shown is the one it set up,
+    ' titled Copy Graphic, with OK for Print and only the selected objects ticked; its Cancel
+    ' leaves it cancelled.
+    <Fact>
+    Public Sub CopyGraphicShowsItsSetUp()
+        Dim Shown As String = Nothing
+        Dialogs.Answer(Of PrintSpecialForm)(Sub(f)
+                                                Shown = f.Text & ", " & f.BTN_Print.Text & ", " & f.CHK_Selected.Checked
+                                                f.BTN_Cancel.PerformClick()
+                                            End Sub)
+        Dim Copy As New PrintSpecialForm
+        Copy.ShowCopy()
+        Assert.Equal("Copy Graphic, OK, True", Shown)
+        Assert.True(Copy.Cancelled)
+    End Sub
+
 End Class
