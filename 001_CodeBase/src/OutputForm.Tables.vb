@@ -301,6 +301,7 @@ Partial Friend Class OutputForm
         Application.DoEvents()
 
         If WorkingFormDialog.DialogResult = DialogResult.Cancel Then
+            GridData.Visible = True
             WorkingFormDialog.Close()
             Exit Sub
         End If
@@ -326,6 +327,7 @@ Partial Friend Class OutputForm
         Application.DoEvents()
 
         If WorkingFormDialog.DialogResult = DialogResult.Cancel Then
+            GridData.Visible = True
             WorkingFormDialog.Close()
             Exit Sub
         End If

@@ -1066,9 +1066,10 @@ Public Class OutputSummaryTests
 
     ''' <summary>
     ''' A time simulation of the two-pressure model (J1 falling from 20 psia at 0 s to 16 psia at 1
-    ''' s, steps of 0.5 s; J2 14.7 psia); returns the junction transient table, its page in front.
+    ''' s, steps of TimeStep, by default 0.5 s; J2 14.7 psia); returns the junction transient table,
+    ''' its page in front.
     ''' </summary>
-    Private Shared Function RunTwoPressureTimeRun() As RENVEVIAGrid
+    Private Shared Function RunTwoPressureTimeRun(Optional ByVal TimeStep As Single = 0.5) As RENVEVIAGrid
         BuildTwoPressureModel(20, 68, 1000, 0.01)
         With JctObj(JctIndexFromTag(1)).JPresKnown
             .ClearAllTransientData(0)
@@ -1077,12 +1078,31 @@ Public Class OutputSummaryTests
             .TransientData(0).YUnits(1) = "psia"
         End With
         XTSEnabled = True
-        TransientTests.SetTimes(0.5, 1)
+        TransientTests.SetTimes(TimeStep, 1)
         FORMMDI.MNU_AnalysisRun()
         FORMMDI.SetActiveForm(FORMOutput)
         FORMOutput.TAB_JunctionOutput.SelectedTab = CType(FORMOutput.GRD_JunctionTransient.Parent, C1.Win.C1Command.C1DockingTabPage)
         Return FORMOutput.GRD_JunctionTransient
     End Function
+
+    ' The two-pressure model's time run in steps of 0.01 s: the junction transient table holds a
+    ' row for each junction and time, over 100, so Sort Table By shows its progress window. Its
+    ' Cancel pressed while the rows are read: the table is shown again, its rows as they were.
+    <Fact>
+    Public Sub CancelledSortOfALargeTableShowsTheTableAgain()
+        Dim Grid As RENVEVIAGrid = RunTwoPressureTimeRun(0.01)
+        Assert.True(Grid.Visible)
+        Assert.InRange(Grid.Rows, 102, 1000)
+        Dim Labels = Function() String.Join(",", Enumerable.Range(1, Grid.Rows - 1).Select(Function(r) Grid.TextMatrix(r, 0)))
+        Dim Before As String = Labels()
+        AddHandler Grid.VisibleChanged, Sub()
+                                            If Not Grid.Visible Then Application.OpenForms.OfType(Of CancelForm)().Single().BTN_Cancel.PerformClick()
+                                        End Sub
+        GraphOutputTests.ClickCell(Grid, 1, GraphOutputTests.ColumnOf(Grid, "P Stag. In"))
+        FORMMenus.tb_Output_SortOutput.PerformClick()
+        Assert.True(Grid.Visible)
+        Assert.Equal(Before, Labels())
+    End Sub
 
     ''' <summary>Each row of Grid, by its label, shows in column Col J1 20, 18 and 16 psia and J2 14.7 psia x 6.894757 kPa.</summary>
     Private Shared Sub AssertTwoPressureKPa(ByVal Grid As RENVEVIAGrid, ByVal Col As Integer)
