@@ -80,7 +80,7 @@ Partial Friend Class TransferEPA_Form
         Friend NumPipes As Integer = 0
         Private PipeNames As String()
         Private PipeDirection As Integer()
-        Public Sub setJunction(ByVal NameIn As String, ByVal NumberIn As Integer, ByVal ElevIn As Double, ByVal BaseDIn As Integer, ByVal DemandPatIn As Integer, ByVal NameInFileIn As String)
+        Public Sub setJunction(ByVal NameIn As String, ByVal NumberIn As Integer, ByVal ElevIn As Double, ByVal BaseDIn As Double, ByVal DemandPatIn As Integer, ByVal NameInFileIn As String)
             Name = NameIn
             NameInFile = NameInFileIn
             Number = NumberIn

@@ -502,6 +502,38 @@ Public Class DatabaseImportTests
         Assert.Equal("10", CheckValve(5))
     End Sub
 
+    ' A branch J3 with a boundary flow of 2.5 gal/min exported to EPANET (in GPM): its junction
+    ' line's demand is 2.5 in size, not a whole number.
+    <Fact>
+    Public Sub EpanetExportKeepsAFractionalDemand()
+        BuildTwoPressureModel()
+        Dim Api As New AFTAPI.AFTAPIService
+        Assert.Equal("", Api.AFTAPIAddJctByCoords(JunctionTypeEnum.BRANCH, 3, 250, 300))
+        Assert.Equal("", Api.AFTAPIAddPipe(2, 1, 3))
+        Assert.Equal("", Api.AFTAPIAddPipe(3, 3, 2))
+        AutoConnectAll(False)
+        With JctObj(JctIndexFromTag(3))
+            .ElevationUnits = "feet"
+            .JBranch.BoundaryFlowType = 0 : .JBranch.BoundaryFlow = 2.5 : .JBranch.BoundaryFlowUnits = "gal/min"
+        End With
+        For P As Integer = 1 To MaxPipeIndex
+            With PipeObj(P)
+                If P > 1 Then .LengthUnits = "feet" : .AddLengthSegment(100) : .IDUnits = "feet" : .ID = 0.05
+                .RoughnessType = frictionModels.frictionAbsolute : .RoughnessUnits = "inches" : .Roughness = 0.0018
+            End With
+        Next
+        Dim Inp As String = TempFile("Demand.inp")
+        Dim frm As New TransferEPA_Form
+        frm.Initialize("Export")
+        frm.Show()
+        frm.TXT_Path.Text = Inp
+        frm.BTN_Export.Enabled = True
+        frm.BTN_Export.PerformClick()
+        Assert.Equal({"The export was successful."}, Dialogs.Messages)
+        Dim Junction As String() = IO.File.ReadAllLines(Inp).First(Function(L) L.StartsWith("3" & vbTab)).Split(ControlChars.Tab)
+        Assert.Equal(2.5, Math.Abs(CDbl(Junction(2))))
+    End Sub
+
     ' An EPANET file in GPM with the D-W head loss model gives roughness in millifeet: 0.15 is
     ' imported as 0.00015 feet.
     <Fact>
