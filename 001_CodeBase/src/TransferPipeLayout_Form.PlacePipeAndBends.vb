@@ -102,6 +102,8 @@ Partial Friend Class TransferPipeLayout_Form
 
 	Private Function GetBendLossStringAngle(ByVal LocalAngle As Single) As String
 
+		' The bend IDs as PIPEMOD.NewAddLossRefNumber numbers them: 001 is 90 degrees, 002 to 006
+		' are 15 to 75 and 007 to 011 are 105 to 165 degrees; the second Case 90 is never reached.
 		Select Case LocalAngle
 			Case 90
 				GetBendLossStringAngle = "001"
@@ -118,15 +120,15 @@ Partial Friend Class TransferPipeLayout_Form
 			Case 90
 				GetBendLossStringAngle = "007"
 			Case 105
-				GetBendLossStringAngle = "008"
+				GetBendLossStringAngle = "007"
 			Case 120
-				GetBendLossStringAngle = "009"
+				GetBendLossStringAngle = "008"
 			Case 135
-				GetBendLossStringAngle = "010"
+				GetBendLossStringAngle = "009"
 			Case 150
-				GetBendLossStringAngle = "011"
+				GetBendLossStringAngle = "010"
 			Case 165
-				GetBendLossStringAngle = "012"
+				GetBendLossStringAngle = "011"
 			Case Else
 				'need default value for none avail
 				GetBendLossStringAngle = "NA"
