@@ -288,21 +288,21 @@ Partial Friend Class ValveForm
                 TXT_UserBaseArea.Text = ""
             Else
                 Select Case CMB_BaseAreaType.AFTListSelectedValue
-                    Case GlobalMod.AreaTypesEnum.AREA_LOCAL_AREA, _
-                         GlobalMod.AreaTypesEnum.AREA_LOCAL_RADIUS, _
-                         GlobalMod.AreaTypesEnum.AREA_USE_UPSTREAM_AREA, _
-                         GlobalMod.AreaTypesEnum.AREA_USE_DOWNSTREAM_AREA
+                    Case GlobalMod.BaseAreaTypeEnum.baseareaUpstream, _
+                         GlobalMod.BaseAreaTypeEnum.baseareaDownstream, _
+                         GlobalMod.BaseAreaTypeEnum.baseareaUpstreamReduced, _
+                         GlobalMod.BaseAreaTypeEnum.baseareaDownstreamReduced
 
                         CMB_UserBaseAreaUnits.BindStart()
                         TXT_UserBaseArea.Text = ""
                         CMB_UserBaseAreaUnits.Enabled = False
                         EnableTextBox(TXT_UserBaseArea, False)
-                    Case GlobalMod.AreaTypesEnum.AREA_LOCAL_DIAMETER
+                    Case GlobalMod.BaseAreaTypeEnum.baseareaUserArea
                         CMB_UserBaseAreaUnits.Enabled = True
                         EnableTextBox(TXT_UserBaseArea)
                         UNITS.Load_Area_Units(CMB_UserBaseAreaUnits)
                         If TXT_UserBaseArea.Enabled And TXT_UserBaseArea.Visible Then TXT_UserBaseArea.Focus()
-                    Case GlobalMod.AreaTypesEnum.AREA_LOCAL_PERIMETER
+                    Case GlobalMod.BaseAreaTypeEnum.baseareaUserDiameter
                         CMB_UserBaseAreaUnits.Enabled = True
                         EnableTextBox(TXT_UserBaseArea)
                         UNITS.Load_Diameter_Units(CMB_UserBaseAreaUnits)

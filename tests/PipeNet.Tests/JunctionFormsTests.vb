@@ -1117,4 +1117,26 @@ Public Class JunctionFormsTests
         End Using
     End Sub
 
+    ' A valve's base area given as a user diameter: the window offers diameter units for it, and
+    ' OK stores 2 inches with type 3 (the box and its units were greyed and empty, as for a pipe
+    ' area, and OK stored no units).
+    <Fact>
+    Public Sub ValveUserBaseDiameterTakesDiameterUnits()
+        BuildTwoPressureModel()
+        Dim J As Integer = AddJunctionBetween(JunctionTypeEnum.VALVE)
+        Dim Offered As Boolean
+        Dialogs.Answer(Of ValveForm)(Sub(f)
+                                         f.CMB_BaseAreaType.SelectedIndex = f.CMB_BaseAreaType.FindStringExact("User Specified Diameter")
+                                         Offered = f.TXT_UserBaseArea.Enabled And Change_ComboBox_ListIndex(f.CMB_UserBaseAreaUnits, "inches", False, False, False)
+                                         f.TXT_UserBaseArea.Text = "2"
+                                         f.BTN_OK.PerformClick()
+                                     End Sub)
+        OpenJunctionWindow(J)
+        Assert.Empty(Dialogs.Messages)
+        Assert.True(Offered)
+        With JctObj(J).JValve
+            Assert.Equal("3 2 inches", String.Join(" ", .BaseAreaType, ToSTR(.BaseAreaValue), .BaseAreaUnits))
+        End With
+    End Sub
+
 End Class
