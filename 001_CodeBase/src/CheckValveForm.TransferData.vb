@@ -137,9 +137,8 @@ Partial Friend Class CheckValveForm
 			.BaseAreaType = CMB_BaseAreaType.AFTListSelectedValue
 			' No selection yields a negative value, which falls back to the first base-area type.
 			If (.BaseAreaType < 0) Then .BaseAreaType = 0
-			' Relies on enum order: every type from checkvalveBaseAreaSpecified upward uses the
-			' typed value and its units.
-			If (.BaseAreaType >= CheckValveBaseAreaEnum.checkvalveBaseAreaSpecified) Then
+			' Only the user area and the user diameter use the typed value and its units.
+			If (.BaseAreaType = BaseAreaTypeEnum.baseareaUserArea Or .BaseAreaType = BaseAreaTypeEnum.baseareaUserDiameter) Then
 				.BaseAreaValue = CommonNumbers.CSingle(TXT_UserBaseArea.Text, False, False)
 				.BaseAreaUnits = CMB_UserBaseAreaUnits.Text
 			Else
@@ -319,17 +318,17 @@ Partial Friend Class CheckValveForm
 			Else
 				
 				Select Case CMB_BaseAreaType.AFTListSelectedValue
-					Case GlobalMod.CheckValveBaseAreaEnum.checkvalveBaseAreaLargest, GlobalMod.CheckValveBaseAreaEnum.checkvalveBaseAreaSmallest, GlobalMod.CheckValveBaseAreaEnum.checkvalveBaseAreaUpstream, GlobalMod.CheckValveBaseAreaEnum.checkvalveBaseAreaDownstream
+					Case GlobalMod.BaseAreaTypeEnum.baseareaUpstream, GlobalMod.BaseAreaTypeEnum.baseareaDownstream, GlobalMod.BaseAreaTypeEnum.baseareaUpstreamReduced, GlobalMod.BaseAreaTypeEnum.baseareaDownstreamReduced
 						CMB_UserBaseAreaUnits.BindStart()
 						TXT_UserBaseArea.Text = ""
 						CMB_UserBaseAreaUnits.Enabled = False
 						EnableTextBox(TXT_UserBaseArea, False, True, False)
-					Case GlobalMod.CheckValveBaseAreaEnum.checkvalveBaseAreaSpecified
+					Case GlobalMod.BaseAreaTypeEnum.baseareaUserArea
 						CMB_UserBaseAreaUnits.Enabled = True
 						EnableTextBox(TXT_UserBaseArea, True, True, False)
 						Load_Area_Units(CMB_UserBaseAreaUnits)
 						If TXT_UserBaseArea.Enabled And TXT_UserBaseArea.Visible Then TXT_UserBaseArea.Focus()
-					Case GlobalMod.CheckValveBaseAreaEnum.checkvalveBaseAreaSpecifiedDiameter
+					Case GlobalMod.BaseAreaTypeEnum.baseareaUserDiameter
 						CMB_UserBaseAreaUnits.Enabled = True
 						EnableTextBox(TXT_UserBaseArea, True, True, False)
 						Load_Diameter_Units(CMB_UserBaseAreaUnits)

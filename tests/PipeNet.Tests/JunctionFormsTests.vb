@@ -1139,4 +1139,26 @@ Public Class JunctionFormsTests
         End With
     End Sub
 
+    ' The same for a check valve's user base diameter.
+    <Fact>
+    Public Sub CheckValveUserBaseDiameterTakesDiameterUnits()
+        BuildTwoPressureModel()
+        Dim J As Integer = AddJunctionBetween(JunctionTypeEnum.CHECK_VALVE)
+        Dim Offered As Boolean
+        Dialogs.Answer(Of CheckValveForm)(Sub(f)
+                                              f.OPT_Loss_KConstant.Checked = True
+                                              f.TXT_Loss.Text = "2"
+                                              f.CMB_BaseAreaType.SelectedIndex = f.CMB_BaseAreaType.FindStringExact("User Specified Diameter")
+                                              Offered = f.TXT_UserBaseArea.Enabled And Change_ComboBox_ListIndex(f.CMB_UserBaseAreaUnits, "inches", False, False, False)
+                                              f.TXT_UserBaseArea.Text = "2"
+                                              f.BTN_OK.PerformClick()
+                                          End Sub)
+        OpenJunctionWindow(J)
+        Assert.Empty(Dialogs.Messages)
+        Assert.True(Offered)
+        With JctObj(J).JCheckValve
+            Assert.Equal("3 2 inches", String.Join(" ", .BaseAreaType, ToSTR(.BaseAreaValue), .BaseAreaUnits))
+        End With
+    End Sub
+
 End Class
