@@ -39,10 +39,10 @@ Partial Friend Class ValveForm
 
         Select Case GetOption(FRM_LossModel, -1)
             Case specwinSecondaryLossModelEnum.specwinSecondaryLossModelDarby
-                If GetOption(FRM_ValveSource, -1) = specwinValveSourceEnum.specwinValveSourceTable Then
+                If GetOption(FRM_ValveSource, -1) = specwinValveSourceEnum.specwinValveSourceDarby3K Then
                     CheckParameterMagnitude(TXT_Loss, "K1", 0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, bError, False)
-                    CheckParameterMagnitude(TXT_Loss, "Ki", 0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, bError, False)
-                    CheckParameterMagnitude(TXT_Loss, "Kd", 0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, bError, False)
+                    CheckParameterMagnitude(TXT_Loss2, "Ki", 0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, bError, False)
+                    CheckParameterMagnitude(TXT_Loss3, "Kd", 0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, bError, False)
                 Else
                     CheckParameterMagnitude(TXT_Loss, "Loss Factor", 0, magnitudeValueTypeEnum.magnitudeGreaterThanOrEqualTo, 0, magnitudeValueTypeEnum.magnitudeNoMaximum, bError, False)
                 End If

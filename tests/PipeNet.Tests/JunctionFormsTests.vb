@@ -1161,4 +1161,30 @@ Public Class JunctionFormsTests
         End With
     End Sub
 
+    ' A valve of user 3-K (Darby) data given Ki -2 in its window: OK refuses it with the message
+    ' for Ki, and the valve keeps its Ki of 1 (OK stored -2).
+    <Fact>
+    Public Sub ValveThreeKRefusesANegativeKi()
+        BuildTwoPressureModel()
+        Dim J As Integer = AddJunctionBetween(JunctionTypeEnum.VALVE)
+        With JctObj(J).JValve
+            .ValveSource = valveSourceEnum.valveSourceDarby3K
+            .Darby3KLossType = 11
+            .LossValueUser = 0.5
+            .LossValueUser2 = 1
+            .LossValueUser3 = 4
+        End With
+        Dim Refused As Boolean
+        Dialogs.Answer(Of ValveForm)(Sub(f)
+                                         f.TXT_Loss2.Text = "-2"
+                                         f.BTN_OK.PerformClick()
+                                         Refused = f.Visible
+                                         If f.Visible Then f.BTN_Cancel.PerformClick()
+                                     End Sub)
+        OpenJunctionWindow(J)
+        Assert.True(Refused)
+        Assert.Equal({"A negative Ki is not allowed. Please enter a new Ki that is non-negative."}, Dialogs.Messages)
+        Assert.Equal(1.0!, JctObj(J).JValve.LossValueUser2)
+    End Sub
+
 End Class
