@@ -248,8 +248,8 @@ finish:
                 Select Case TwoPipesInOneDirectionDirection
                     Case 1
                         ' East straddles 0 degrees. If both are under 46, the smaller angle comes
-                        ' first, e.g. 10 before 30. If both are over 314, the larger comes first,
-                        ' e.g. 350 before 320. If one is on each side, the one over 314 comes
+                        ' first, e.g. 10 before 30. If both are over 314, the smaller comes first,
+                        ' e.g. 320 before 350. If one is on each side, the one over 314 comes
                         ' first, e.g. 350 before 20, so the order follows the angle through 0.
                         If currentaAngleSortedList(VertPipesEast(0)) < 46 And currentaAngleSortedList(VertPipesEast(1)) < 46 Then
                             'special case for angles between 315 and 0
@@ -262,7 +262,7 @@ finish:
                             End If
                         ElseIf currentaAngleSortedList(VertPipesEast(0)) > 314 And currentaAngleSortedList(VertPipesEast(1)) > 314 Then
                             'special case for angles between 315 and 0
-                            If currentaAngleSortedList(VertPipesEast(0)) > currentaAngleSortedList(VertPipesEast(1)) Then
+                            If currentaAngleSortedList(VertPipesEast(0)) < currentaAngleSortedList(VertPipesEast(1)) Then
                                 ExpectedPipeOrder(1) = VertPipesEast(0)
                                 ExpectedPipeOrder(2) = VertPipesEast(1)
                             Else
