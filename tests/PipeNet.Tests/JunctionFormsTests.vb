@@ -1147,4 +1147,74 @@ Public Class JunctionFormsTests
         Assert.Equal({"Water @STP"}, Shown)
     End Sub
 
+    ' A valve's base area given as a user diameter: the window offers diameter units for it, and
+    ' OK stores 2 inches with type 3 (the box and its units were greyed and empty, as for a pipe
+    ' area, and OK stored no units).
+    <Fact>
+    Public Sub ValveUserBaseDiameterTakesDiameterUnits()
+        BuildTwoPressureModel()
+        Dim J As Integer = AddJunctionBetween(JunctionTypeEnum.VALVE)
+        Dim Offered As Boolean
+        Dialogs.Answer(Of ValveForm)(Sub(f)
+                                         f.CMB_BaseAreaType.SelectedIndex = f.CMB_BaseAreaType.FindStringExact("User Specified Diameter")
+                                         Offered = f.TXT_UserBaseArea.Enabled And Change_ComboBox_ListIndex(f.CMB_UserBaseAreaUnits, "inches", False, False, False)
+                                         f.TXT_UserBaseArea.Text = "2"
+                                         f.BTN_OK.PerformClick()
+                                     End Sub)
+        OpenJunctionWindow(J)
+        Assert.Empty(Dialogs.Messages)
+        Assert.True(Offered)
+        With JctObj(J).JValve
+            Assert.Equal("3 2 inches", String.Join(" ", .BaseAreaType, ToSTR(.BaseAreaValue), .BaseAreaUnits))
+        End With
+    End Sub
+
+    ' The same for a check valve's user base diameter.
+    <Fact>
+    Public Sub CheckValveUserBaseDiameterTakesDiameterUnits()
+        BuildTwoPressureModel()
+        Dim J As Integer = AddJunctionBetween(JunctionTypeEnum.CHECK_VALVE)
+        Dim Offered As Boolean
+        Dialogs.Answer(Of CheckValveForm)(Sub(f)
+                                              f.OPT_Loss_KConstant.Checked = True
+                                              f.TXT_Loss.Text = "2"
+                                              f.CMB_BaseAreaType.SelectedIndex = f.CMB_BaseAreaType.FindStringExact("User Specified Diameter")
+                                              Offered = f.TXT_UserBaseArea.Enabled And Change_ComboBox_ListIndex(f.CMB_UserBaseAreaUnits, "inches", False, False, False)
+                                              f.TXT_UserBaseArea.Text = "2"
+                                              f.BTN_OK.PerformClick()
+                                          End Sub)
+        OpenJunctionWindow(J)
+        Assert.Empty(Dialogs.Messages)
+        Assert.True(Offered)
+        With JctObj(J).JCheckValve
+            Assert.Equal("3 2 inches", String.Join(" ", .BaseAreaType, ToSTR(.BaseAreaValue), .BaseAreaUnits))
+        End With
+    End Sub
+
+    ' A valve of user 3-K (Darby) data given Ki -2 in its window: OK refuses it with the message
+    ' for Ki, and the valve keeps its Ki of 1 (OK stored -2).
+    <Fact>
+    Public Sub ValveThreeKRefusesANegativeKi()
+        BuildTwoPressureModel()
+        Dim J As Integer = AddJunctionBetween(JunctionTypeEnum.VALVE)
+        With JctObj(J).JValve
+            .ValveSource = valveSourceEnum.valveSourceDarby3K
+            .Darby3KLossType = 11
+            .LossValueUser = 0.5
+            .LossValueUser2 = 1
+            .LossValueUser3 = 4
+        End With
+        Dim Refused As Boolean
+        Dialogs.Answer(Of ValveForm)(Sub(f)
+                                         f.TXT_Loss2.Text = "-2"
+                                         f.BTN_OK.PerformClick()
+                                         Refused = f.Visible
+                                         If f.Visible Then f.BTN_Cancel.PerformClick()
+                                     End Sub)
+        OpenJunctionWindow(J)
+        Assert.True(Refused)
+        Assert.Equal({"A negative Ki is not allowed. Please enter a new Ki that is non-negative."}, Dialogs.Messages)
+        Assert.Equal(1.0!, JctObj(J).JValve.LossValueUser2)
+    End Sub
+
 End Class
