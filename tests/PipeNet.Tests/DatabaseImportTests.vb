@@ -507,12 +507,8 @@ Public Class DatabaseImportTests
     <Fact>
     Public Sub EpanetExportKeepsAFractionalDemand()
         BuildTwoPressureModel()
-        Dim Api As New AFTAPI.AFTAPIService
-        Assert.Equal("", Api.AFTAPIAddJctByCoords(JunctionTypeEnum.BRANCH, 3, 250, 300))
-        Assert.Equal("", Api.AFTAPIAddPipe(2, 1, 3))
-        Assert.Equal("", Api.AFTAPIAddPipe(3, 3, 2))
-        AutoConnectAll(False)
-        With JctObj(JctIndexFromTag(3))
+        Dim J As Integer = JunctionFormsTests.AddJunctionBetween(JunctionTypeEnum.BRANCH)
+        With JctObj(J)
             .ElevationUnits = "feet"
             .JBranch.BoundaryFlowType = 0 : .JBranch.BoundaryFlow = 2.5 : .JBranch.BoundaryFlowUnits = "gal/min"
         End With

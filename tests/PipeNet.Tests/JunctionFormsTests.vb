@@ -17,7 +17,7 @@ Public Class JunctionFormsTests
     End Sub
 
     ' Junction 3 of type JctType between the two pressure junctions, joined by pipes 2 and 3.
-    Private Shared Function AddJunctionBetween(ByVal JctType As JunctionTypeEnum) As Integer
+    Friend Shared Function AddJunctionBetween(ByVal JctType As JunctionTypeEnum) As Integer
         Dim Api As New AFTAPI.AFTAPIService
         Assert.Equal("", Api.AFTAPIAddJctByCoords(JctType, 3, 250, 300))
         Assert.Equal("", Api.AFTAPIAddPipe(2, 1, 3))
