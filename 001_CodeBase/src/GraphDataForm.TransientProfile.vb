@@ -254,7 +254,7 @@ Partial Friend Class GraphDataForm
 
                 If cmb_ProfileMaxMin.SelectedIndex > 0 Then 'selected Max, Min, or both
                     Select Case cmb_ProfileMaxMin.SelectedIndex
-                        Case 0
+                        Case 1
                             'Specify 2 groups per flow path
                             NumProfileGroups = NumProfileGroups + 2
                             FORMGraph.GraphGrTransObj.NumProfilePlots = NumProfileGroups
@@ -376,7 +376,7 @@ Partial Friend Class GraphDataForm
 
                 If cmb_ProfileMaxMin.SelectedIndex > 0 Then
                     Select Case cmb_ProfileMaxMin.SelectedIndex
-                        Case 0
+                        Case 1
                             'Specify 2 groups per flow path
                             NumProfileGroups = 2 * NumProfileGroups
                             FORMGraph.GraphGrTransObj.NumProfilePlots = NumProfileGroups
