@@ -255,9 +255,9 @@ Partial Module RENVEVIAGraphFunctions
             Mtrx = (DP2Hi - DP2Lo) / (DP1Hi - DP1Lo)
           End If
 
-          If NearRealNumbers(Mtrx, 0) Then
+          If NearRealNumbers(Mtrx, 0) And Not ErrFlag Then
             ' The message and ErrFlag do not stop the iteration; the loop carries on with whatever
-            ' slope was found.
+            ' slope was found. The message shows once a call, as ErrFlag is then set.
             ShowMessage("Error calculating composite " + PumpTypeText + " curve for " + JctObj(JctIndex).NumberAndName(True) + ". The " + PumpTypeText + " head curve has a region that is flat which cannot be solved with this graphing method." +
                       " If you change the " + PumpTypeText + " data slghtly to make it sloped it may resolve this error.")
             ErrFlag = True

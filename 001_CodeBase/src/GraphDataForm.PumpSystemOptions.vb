@@ -116,9 +116,10 @@ Partial Friend Class GraphDataForm
                         RawDP_50 = SOLVMOD2.CompressorDP(JctIndex, RawDP_L, True, Speed * 100, False, False, -1)
                         RawDP_TanLine = (RawDP - RawDP_50) / (RawDP_U - RawDP_L)
                     End If
-                    ' A slope still flat after every retry shows a message and sets ErrFlag, but
-                    ' the iteration is not stopped and continues with the flat slope.
-                    If CommonNumbers.NearRealNumbers(RawDP_TanLine, 0.0#, 0.99999) Then
+                    ' A slope still flat after every retry shows a message and sets ErrFlag, once
+                    ' a call (the set ErrFlag skips it after), but the iteration is not stopped
+                    ' and continues with the flat slope.
+                    If CommonNumbers.NearRealNumbers(RawDP_TanLine, 0.0#, 0.99999) And Not ErrFlag Then
                         ErrMsg = "Error calculating composite pump curve for " & JctObj(JctIndex).NumberAndName(True, 1, True) & "."
                         ErrMsg = ErrMsg & " The pump head curve has a region that is flat which cannot be solved with this graphing method."
                         ErrMsg = ErrMsg & " If you change the pump data slghtly to make it sloped it may resolve this error."
