@@ -332,8 +332,8 @@ Partial Friend Class GraphDataForm
 
             End If
 
-            'Y Min and Max
-            .GraphSetMinMax(FormGraph.GRA_Data, GraphForm.GraphAreaEnum.YAxis, MinLimit, MaxLimit)
+            'Y Min and Max (of the secondary axis for Y2 data)
+            .GraphSetMinMax(FormGraph.GRA_Data, If(Y2, GraphForm.GraphAreaEnum.YAxis2, GraphForm.GraphAreaEnum.YAxis), MinLimit, MaxLimit)
 
 
         End With
