@@ -2611,7 +2611,8 @@ Module PIPEMod
 			' Runs only when some inner or outer point exists. Flag-0 rows right of the transition
 			' are removed, except row 1.
 			If LastPointFlag = False Then     'Delete bogus end data
-				For PointIndex = 1 To .NumDataPoints
+				' Runs from the last row back, so a removal shifts only rows already checked.
+				For PointIndex = .NumDataPoints To 1 Step -1
 					columnCount = .YValue(PointIndex, 2)
 					Select Case columnCount
 						Case 0
@@ -2626,7 +2627,7 @@ Module PIPEMod
 			If ScaledDiameter < BaseDiameter And PipeIsGrowing = False Then
 				' When shrinking a curve that had non-inner points, inner rows left of the
 				' transition are removed, except the last row.
-				For PointIndex = 1 To .NumDataPoints
+				For PointIndex = .NumDataPoints To 1 Step -1
 					columnCount = .YValue(PointIndex, 2)
 					Select Case columnCount
 						Case 1

@@ -917,4 +917,25 @@ Public Class TransientTests
         Assert.Equal(0.0!, Scaled.YValue(1, 2))
     End Sub
 
+    ' The same scaling of a curve with three flag-0 points ahead of two inner ones (1, 10; 1.8, 8;
+    ' 2, 7.6 ft/s, ft/100 ft, then 3.2, 9 and 5, 9.5): the flag-0 points scale to 2, 3.6 and 4
+    ' ft/s, the line through the last two meets the inner line at 2.95 ft/s, so 3.6 and 4 lie right
+    ' of the transition and both go, leaving row 1, the transition and the two inner points (the
+    ' 4 ft/s row slid into the removed row's place and was passed over).
+    <Fact>
+    Public Sub ScaledSlurryCurveDropsEveryFlagZeroPointRightOfItsTransition()
+        Dim Base As New CRawDataSet
+        Base.ResetNumYGroups(2)
+        Base.XUnits = "feet/sec"
+        Base.YUnits(1) = "ft/100 ft"
+        Base.YUnits(2) = "None"
+        For Each P As Single() In {New Single() {1, 10, 0}, New Single() {1.8, 8, 0}, New Single() {2, 7.6, 0}, New Single() {3.2, 9, 1}, New Single() {5, 9.5, 1}}
+            Base.AddXYData(P(0), P(2), 2, Base.AddXYData(P(0), P(1), 1, 0))
+        Next
+        Dim Scaled As CRawDataSet = Nothing
+        NSLCalcScaledCurve(0.5, Base, 1, Scaled, 70)
+        Assert.Equal({0.0!, -1.0!, 1.0!, 1.0!}, Enumerable.Range(1, Scaled.NumDataPoints).Select(Function(r) Scaled.YValue(r, 2)).ToArray())
+        Assert.InRange(Scaled.XValue(2), 2.9!, 3.0!)
+    End Sub
+
 End Class
