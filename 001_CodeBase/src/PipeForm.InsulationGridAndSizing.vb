@@ -453,7 +453,7 @@ ExitFunction:
                 End If
 
                 LoadInsulationDataSources(KSourceIndex(.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpText, RowIndex, 2)), MaterialIndex, SizeIndex, TypeIndex)
-                LoadInsulationDataNames(KSourceIndex(.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpText, RowIndex, 2)), CStr(KSourceIndex(.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpText, RowIndex, 3))), MaterialIndex, SizeIndex, TypeIndex)
+                LoadInsulationDataNames(KSourceIndex(.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpText, RowIndex, 2)), CStr(.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpText, RowIndex, 3)), MaterialIndex, SizeIndex, TypeIndex)
 
                 If EmptyString(.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpText, RowIndex, 4)) Then
                     TXT_InsulationThickness.Text = ""

@@ -598,5 +598,35 @@ Public Class PipeFormsTests
         Assert.Equal("Material Database: Foam (Test DB)", Shown)
     End Sub
 
+    ' Pipe window, heat transfer: a pipe insulated with the second of two custom insulations, "Beta
+    ' Wrap", taken into the heat transfer grid by the conduction model and back out by choosing the
+    ' convective model again, shows "Beta Wrap" again (the name was looked up as a source index, so
+    ' the first, "Alpha Wrap", showed).
+    <Fact>
+    Public Sub InsulationNameComesBackFromTheHeatTransferGrid()
+        BuildTwoPressureModel()
+        For Each Name As String In {"Alpha Wrap", "Beta Wrap"}
+            Dim Wrap As New CInsulation
+            Wrap.Name = Name
+            AddCustomInsulation(Wrap)
+        Next
+        Dim Shown As String = Nothing
+        Dialogs.Answer(Of PipeForm)(Sub(frm)
+                                        frm.CMB_HeatTransferModel.SelectedIndex = frm.CMB_HeatTransferModel.AFTListGetIndex(1)
+                                        frm.CMB_InsulationType.SelectedIndex = 1
+                                        frm.CMB_InsulationDataSource.SelectedIndex = frm.CMB_InsulationDataSource.FindStringExact("Insulation Database")
+                                        frm.CMB_InsulationDataName.SelectedIndex = frm.CMB_InsulationDataName.FindStringExact("Beta Wrap")
+                                        frm.TXT_InsulationThickness.Text = "1"
+                                        frm.CMB_HeatTransferModel.SelectedIndex = frm.CMB_HeatTransferModel.AFTListGetIndex(2)
+                                        frm.CMB_HeatTransferModel.SelectedIndex = frm.CMB_HeatTransferModel.AFTListGetIndex(1)
+                                        Shown = frm.CMB_InsulationDataSource.Text & ": " & frm.CMB_InsulationDataName.Text
+                                        frm.BTN_Cancel.PerformClick()
+                                    End Sub)
+        FORMWorkspace.WorkspacePipeIndex = 1
+        OpenSpecWindow()
+        Assert.Empty(Dialogs.Messages)
+        Assert.Equal("Insulation Database: Beta Wrap", Shown)
+    End Sub
+
 
 End Class
