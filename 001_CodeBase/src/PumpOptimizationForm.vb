@@ -365,7 +365,12 @@ Friend Class PumpOptimizationForm
         ' Change the name of the constraint set.
         PumpConstraints.ConstraintSet(iSet).SetName = aName
 
-        ' Now change the name of the constraint on all existing junctions.
+        ' Now change the name of the constraint on all existing junctions. The junctions are
+        ' backed up first, as for a delete, so that Cancel puts their old name back.
+        If ItemsDeleted = False Then
+            ItemsDeleted = True
+            ObjectBackup.SaveObjects(backupEnum.backupJunctions)
+        End If
 
         For j = 1 To NumberOfComponentTypes(17)
             With JctPump(j).JPump
@@ -667,7 +672,8 @@ Friend Class PumpOptimizationForm
 
         ModelSavedFlag = False
         If ItemsDeleted Then
-            ' Releasing the backup keeps the deletions; Cancel would have restored it instead.
+            ' Releasing the backup keeps the deletions and renames; Cancel would have restored it
+            ' instead.
             ObjectBackup.ReleaseObjects(backupEnum.backupJunctions)
         End If
 

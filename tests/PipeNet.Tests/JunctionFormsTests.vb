@@ -1217,4 +1217,35 @@ Public Class JunctionFormsTests
         Assert.Equal(1.0!, JctObj(J).JValve.LossValueUser2)
     End Sub
 
+    ' A compressor on constraint set "Rise": the set renamed "Lift" in the Constraints window opened
+    ' from the compressor's window, then Cancel there and in the compressor's window, leaves the set
+    ' and the compressor both on "Rise" (the compressor kept "Lift", a set the model no longer had).
+    <Fact>
+    Public Sub CancelledConstraintSetRenameLeavesTheCompressorOnItsSet()
+        BuildTwoPressureModel()
+        Dim J As Integer = AddJunctionBetween(JunctionTypeEnum.PUMP)
+        ' Automatic sizing is a licensed module: the test starts behind its check.
+        FORMMDI.APS_ANS_SizingMode = aps_ans_sizingmodeEnum.aps_ans_sizingmodeNetwork
+        PumpConstraints.CreateConstraintSet("Rise")
+        JctObj(J).JPump.AddConstraint("Rise")
+        Dialogs.Answer(Of PumpForm)(Sub(f)
+                                        f.TAB_Specs.SelectedTab = f.TAB_Sizing
+                                        f.BTN_Constraints.PerformClick()
+                                        f.BTN_Cancel.PerformClick()
+                                    End Sub)
+        Dialogs.Answer(Of PumpOptimizationForm)(Sub(f)
+                                                    f.LST_ConstraintDataSets.SelectedIndex = 0
+                                                    GetType(ToolStrip).GetMethod("OnItemClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.mEditConstraint, {New ToolStripItemClickedEventArgs(f.mRenameSet)})
+                                                    f.BTN_Cancel.PerformClick()
+                                                End Sub)
+        Dialogs.Answer(Of NameForm)(Sub(f)
+                                        f.TXT_Name.Text = "Lift"
+                                        f.BTN_OK.PerformClick()
+                                    End Sub)
+        OpenJunctionWindow(J)
+        Assert.Empty(Dialogs.Messages)
+        Assert.Equal("Rise", PumpConstraints.ConstraintSet(1).SetName)
+        Assert.Equal("Rise", JctObj(J).JPump.ConstraintName(1))
+    End Sub
+
 End Class
