@@ -112,7 +112,7 @@ Friend Class PumpOptimizationForm
                         ' The array is 1-based: element 0 is never filled, and names occupy 1 to
                         ' cnt, matching the count passed to ShowOKCancelWithArray.
                         ReDim Preserve aName(cnt)
-                        aName(cnt) = JctObj(j).NumberAndName(True, 1, False)
+                        aName(cnt) = JctPump(j).NumberAndName(True, 1, False)
                     End If
                 Next i
             End With

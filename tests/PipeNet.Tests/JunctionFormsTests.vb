@@ -1248,4 +1248,35 @@ Public Class JunctionFormsTests
         Assert.Equal("Rise", JctObj(J).JPump.ConstraintName(1))
     End Sub
 
+    ' A compressor on constraint set "Rise", added between the two pressure junctions: deleting the
+    ' set from the Constraints window asks first and lists that compressor as the one to lose it
+    ' (the list named the junction whose index was the compressor's number, J1).
+    <Fact>
+    Public Sub ConstraintSetDeleteListsTheCompressorUsingIt()
+        BuildTwoPressureModel()
+        Dim J As Integer = AddJunctionBetween(JunctionTypeEnum.PUMP)
+        ' Automatic sizing is a licensed module: the test starts behind its check.
+        FORMMDI.APS_ANS_SizingMode = aps_ans_sizingmodeEnum.aps_ans_sizingmodeNetwork
+        PumpConstraints.CreateConstraintSet("Rise")
+        JctObj(J).JPump.AddConstraint("Rise")
+        Dim Listed As String = Nothing
+        Dialogs.Answer(Of PumpForm)(Sub(f)
+                                        f.TAB_Specs.SelectedTab = f.TAB_Sizing
+                                        f.BTN_Constraints.PerformClick()
+                                        f.BTN_Cancel.PerformClick()
+                                    End Sub)
+        Dialogs.Answer(Of PumpOptimizationForm)(Sub(f)
+                                                    f.LST_ConstraintDataSets.SelectedIndex = 0
+                                                    GetType(ToolStrip).GetMethod("OnItemClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.mEditConstraint, {New ToolStripItemClickedEventArgs(f.mDeleteSet)})
+                                                    f.BTN_Cancel.PerformClick()
+                                                End Sub)
+        Dialogs.Answer(Of InfoForm)(Sub(f)
+                                        Listed = f.LST_Info.AFTList(f.LST_Info.AFTList.Count - 1).Name
+                                        f.BTN_Cancel.PerformClick()
+                                    End Sub)
+        OpenJunctionWindow(J)
+        Assert.Empty(Dialogs.Messages)
+        Assert.Equal(JctObj(J).NumberAndName(True, 1, False), Listed)
+    End Sub
+
 End Class
