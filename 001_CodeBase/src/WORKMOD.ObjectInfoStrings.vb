@@ -210,22 +210,52 @@ Partial Module WORKMOD
             FillPipeArray(ObjSelectEnum.ObjSelectWorkspaceVisible, PipeArr, NumPipes, False, -1)
             FillJctArray(ObjSelectEnum.ObjSelectWorkspaceVisible, JctArr, NumJcts, False, -1, 0)
             FillAnnotArray(ObjSelectEnum.ObjSelectWorkspaceVisible, AnnotArr, NumAnnots)
+            ' The extent: the shown pipes' vertices, junctions' centres and annotations' corners.
+            MinX = Single.MaxValue
+            MinY = Single.MaxValue
+            MaxX = Single.MinValue
+            MaxY = Single.MinValue
+            For i As Integer = 1 To NumPipes
+                With PipeObj(PipeArr(i))
+                    For v As Integer = 1 To .NumVerticies
+                        MinX = Math.Min(MinX, .Xwksp(v))
+                        MaxX = Math.Max(MaxX, .Xwksp(v))
+                        MinY = Math.Min(MinY, .Ywksp(v))
+                        MaxY = Math.Max(MaxY, .Ywksp(v))
+                    Next
+                End With
+            Next
+            For i As Integer = 1 To NumJcts
+                MinX = Math.Min(MinX, JctObj(JctArr(i)).CenterX)
+                MaxX = Math.Max(MaxX, JctObj(JctArr(i)).CenterX)
+                MinY = Math.Min(MinY, JctObj(JctArr(i)).CenterY)
+                MaxY = Math.Max(MaxY, JctObj(JctArr(i)).CenterY)
+            Next
+            For i As Integer = 1 To NumAnnots
+                With AnnotationMgr.Annotation(AnnotArr(i))
+                    MinX = Math.Min(MinX, Math.Min(.X1, .X2))
+                    MaxX = Math.Max(MaxX, Math.Max(.X1, .X2))
+                    MinY = Math.Min(MinY, Math.Min(.Y1, .Y2))
+                    MaxY = Math.Max(MaxY, Math.Max(.Y1, .Y2))
+                End With
+            Next
             With FORMWorkspace
                 WinHeight = FORMWorkspace.Height
                 ' The toolbox panel width is excluded so the fit covers only the visible drawing
                 ' area.
                 WinWidth = FORMWorkspace.Width - .PIC_ToolboxBckgrnd.Width
-                If MaxX <> MinX Then
+                If MaxX > MinX Then
                     ScaleX = WinWidth / (MaxX - MinX)
                 End If
-                If MaxY <> MinY Then
+                If MaxY > MinY Then
                     ScaleY = WinHeight / (MaxY - MinY)
                 End If
             End With
-            ' The smaller scale is taken so both axes fit, and 0.95 leaves a 5% margin. Example:
+            ' The smaller scale is taken so both axes fit (an axis with no extent has scale 0 and
+            ' is not counted), and 0.95 leaves a 5% margin. Example:
             ' ScaleX 1.9 and ScaleY 3 give 100*1.9*0.95 = 180.5, which CInt rounds to even, giving
             ' 180.
-            If ScaleX < ScaleY Then
+            If ScaleY = 0 Or ScaleX > 0 And ScaleX < ScaleY Then
                 NewZoom = CInt(100 * ScaleX * 0.95)
             Else
                 NewZoom = CInt(100 * ScaleY * 0.95)
@@ -270,19 +300,48 @@ Partial Module WORKMOD
             FillPipeArray(ObjSelectEnum.ObjSelectVisualReportVisible, PipeArr, NumPipes, False, -1)
             FillJctArray(ObjSelectEnum.ObjSelectVisualReportVisible, JctArr, NumJcts, False, -1, 0)
             FillAnnotArray(ObjSelectEnum.ObjSelectVisualReportVisible, AnnotArr, NumAnnots)
+            ' The extent: the shown pipes' vertices, junctions' centres and annotations' corners.
+            MinX = Single.MaxValue
+            MinY = Single.MaxValue
+            MaxX = Single.MinValue
+            MaxY = Single.MinValue
+            For i As Integer = 1 To NumPipes
+                With PipeObj(PipeArr(i))
+                    For v As Integer = 1 To .NumVerticies
+                        MinX = Math.Min(MinX, .Xwksp(v))
+                        MaxX = Math.Max(MaxX, .Xwksp(v))
+                        MinY = Math.Min(MinY, .Ywksp(v))
+                        MaxY = Math.Max(MaxY, .Ywksp(v))
+                    Next
+                End With
+            Next
+            For i As Integer = 1 To NumJcts
+                MinX = Math.Min(MinX, JctObj(JctArr(i)).CenterX)
+                MaxX = Math.Max(MaxX, JctObj(JctArr(i)).CenterX)
+                MinY = Math.Min(MinY, JctObj(JctArr(i)).CenterY)
+                MaxY = Math.Max(MaxY, JctObj(JctArr(i)).CenterY)
+            Next
+            For i As Integer = 1 To NumAnnots
+                With AnnotationMgr.Annotation(AnnotArr(i))
+                    MinX = Math.Min(MinX, Math.Min(.X1, .X2))
+                    MaxX = Math.Max(MaxX, Math.Max(.X1, .X2))
+                    MinY = Math.Min(MinY, Math.Min(.Y1, .Y2))
+                    MaxY = Math.Max(MaxY, Math.Max(.Y1, .Y2))
+                End With
+            Next
             With FORMVisual
                 WinHeight = FORMVisual.Height
                 ' This matches ZoomFitToWorkspace, except the full form width is used because
                 ' there is no toolbox to exclude.
                 WinWidth = FORMVisual.Width
-                If MaxX <> MinX Then
+                If MaxX > MinX Then
                     ScaleX = WinWidth / (MaxX - MinX)
                 End If
-                If MaxY <> MinY Then
+                If MaxY > MinY Then
                     ScaleY = WinHeight / (MaxY - MinY)
                 End If
             End With
-            If ScaleX < ScaleY Then
+            If ScaleY = 0 Or ScaleX > 0 And ScaleX < ScaleY Then
                 NewZoom = CInt(100 * ScaleX * 0.95)
             Else
                 NewZoom = CInt(100 * ScaleY * 0.95)
