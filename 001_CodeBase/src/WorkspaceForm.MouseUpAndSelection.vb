@@ -505,7 +505,7 @@ SkipUndoCheck:
            WorkspaceMode = workspaceModeEnum.workspaceModeDrawMultiplePipe Then
             Dim cancel As Boolean
             ModelChangeEffect(-1, True, cancel)  'for either pipe drawing method
-            If Not PipeSegmentTooSmall(PipeIndex) Or cancel Then
+            If PipeSegmentTooSmall(PipeIndex) Or cancel Then
                 PipeTagRegister.DeleteTag(PipeObj(MaxPipeIndex).Number, ScenarioMgr.CurrentPathName, False)
                 PipeObj(MaxPipeIndex) = Nothing
                 MaxPipeIndex = MaxPipeIndex - 1
@@ -528,7 +528,7 @@ SkipUndoCheck:
            WorkspaceMode = workspaceModeEnum.workspaceModeDrawMultiplePipe Then
             Dim cancel As Boolean
             ModelChangeEffect(-1, True, cancel)  'for either pipe drawing method
-            If Not PipeSegmentTooSmall(PipeIndex) Or cancel Then
+            If PipeSegmentTooSmall(PipeIndex) Or cancel Then
                 PipeTagRegister.DeleteTag(PipeObj(MaxPipeIndex).Number, ScenarioMgr.CurrentPathName, False)
                 PipeObj(MaxPipeIndex) = Nothing
                 MaxPipeIndex = MaxPipeIndex - 1
