@@ -61,7 +61,7 @@ Partial Public Class Workspace_Layers_UC
                                 newLayerRow = LayerInsert(newLayerName, i, False, False, True, False, False)
                             Case bbNewStandardFromWS.Name, bbl_NewStandardFromWS.Name
                                 newLayerRow = LayerInsert(newLayerName, i, False, False, False, True, False)
-                            Case bbNewColorMapAnimation.Name, bbl_NewColorMap.Name
+                            Case bbNewColorMapAnimation.Name, bbl_NewColorMap.Name, bbNewScenarioComparison.Name
                                 newLayerRow = LayerInsert(newLayerName, i, True, False, False, False, False)
                         End Select
 

@@ -229,6 +229,20 @@ Public Class WorkspaceDisplayTests
         Assert.Equal(7, WorkspaceLayersDS.LayerSettingPipesJunctions.FindByLayerID(1).PipeThickness)
     End Sub
 
+    ' On the layers tab, New Scenario Comparison named "Compare", OK: the tab lists Compare with
+    ' the results layers (nothing was made).
+    <Fact>
+    Public Sub NewScenarioComparisonMakesItsLayer()
+        BuildTwoPressureModel()
+        FORMMDIControls.tabTop.SelectedTabPage = FORMMDIControls.tbLayers
+        Dialogs.Answer(Of General_Textbox_Form)(Sub(f)
+                                                    f.TXT_Name.Text = "Compare"
+                                                    f.BTN_OK.PerformClick()
+                                                End Sub)
+        FORMMDI.WorkspaceLayers.bbNewScenarioComparison.PerformClick()
+        Assert.Equal({"Compare"}, FORMMDI.WorkspaceLayers.TreeList_Layer.Nodes(0).Nodes.Cast(Of DevExpress.XtraTreeList.Nodes.TreeListNode)().Select(Function(n) n.GetValue(FORMMDI.WorkspaceLayers.cl_Layer)))
+    End Sub
+
     ' Tools, User Options, Colors and Fonts: the base scenario's workspace background (255, 250,
     ' 205), OK: the workspace is drawn on it (it stayed white).
     <Fact>
