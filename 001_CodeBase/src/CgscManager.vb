@@ -476,9 +476,13 @@ ErrHandler:
             End Select
         Next i
 
-        ' Only pipe tag changes are applied to variables.
+        ' Each kind of tag change retags the variables of its own kind.
         For i = 1 To NumVariables
             Select Case ObjType
+                Case Is = OBJ_TYPES.JUNCTION
+                    With VariableObj(i)
+                        If .ObjectType > 0 And .ObjectTag = OldTag Then .ObjectTag = NewTag
+                    End With
                 Case Is = OBJ_TYPES.PIPE
                     With VariableObj(i)
                         If .ObjectType = 0 And .ObjectTag = OldTag Then .ObjectTag = NewTag

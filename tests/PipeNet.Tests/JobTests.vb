@@ -858,6 +858,25 @@ Public Class JobTests
         Assert.InRange(PipeResults(1).Mdot, 0.000594, 0.000606)
     End Sub
 
+    ' The goal seek rows of GoalSeekRowsForTheGoalFlow, then in its window J1 numbered 7, which
+    ' takes the variable to junction 7 (it stayed on 1, a junction no longer there): the run meets
+    ' the goal.
+    <Fact>
+    Public Sub GoalSeekVariableFollowsItsJunctionsNewNumber()
+        GoalSeekRowsForTheGoalFlow()
+        Dialogs.Answer(Of PressureJctForm)(Sub(f)
+                                               f.TXT_JctNumber.Text = "7"
+                                               f.BTN_OK.PerformClick()
+                                           End Sub)
+        FORMWorkspace.WorkspaceJctIndex = 1
+        OpenSpecWindow()
+        Assert.Equal(7, GSCManager.VariableObj(1).ObjectTag)
+        FORMMDI.MNU_AnalysisRun()
+        Assert.Empty(Dialogs.Messages)
+        Assert.True(SolverConverged, SolverMessage)
+        Assert.InRange(PipeResults(1).Mdot, 0.000594, 0.000606)
+    End Sub
+
     <Fact>
     Public Sub GoalSeekRaisesTheInletPressureUntilThePipeCarriesTheGoalFlow()
         GoalSeekRowsForTheGoalFlow()
