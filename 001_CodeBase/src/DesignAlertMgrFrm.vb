@@ -1073,10 +1073,10 @@ Public Class DesignAlertMgrFrm
             For J As Integer = 0 To LocalList.AFTList.Count - 1
                 Temp = LocalList.AFTList(J).Value
                 ListIndex = LST_ShowPipesJcts.AFTListGetIndex(Temp)
-                If LST_ShowPipesJcts.GetItemChecked(J) = True Then
-                    LocalList.SetItemChecked(ListIndex, True)
+                If ListIndex >= 0 AndAlso LST_ShowPipesJcts.GetItemChecked(ListIndex) = True Then
+                    LocalList.SetItemChecked(J, True)
                 Else
-                    LocalList.SetItemChecked(ListIndex, False)
+                    LocalList.SetItemChecked(J, False)
                 End If
             Next
 
@@ -1090,6 +1090,12 @@ Public Class DesignAlertMgrFrm
             End If
             'Now turn everything off first and then turn on the items you want
             LST_ShowPipesJcts.Visible = False
+            ' With Selected shown, the list holds only the checked objects: it is filled again so
+            ' that every object of the dialog has its row, and cut back to the checked ones after.
+            If OPT_DisplayPipes_Selected.Checked Then
+                If ListObjType = COMPDATA.objtypesEnum.objtypePipe Then LoadPipesIntoListAndSelect() Else LoadJctsIntoListAndSelect(COMPDATA.ItemType.All)
+                LoadFlag = True
+            End If
             For J As Integer = 0 To LocalList.AFTList.Count - 1
                 Temp = LocalList.AFTList(J).Value
                 ListIndex = LST_ShowPipesJcts.AFTListGetIndex(Temp)
@@ -1099,6 +1105,7 @@ Public Class DesignAlertMgrFrm
                     LST_ShowPipesJcts.SetItemChecked(ListIndex, False)
                 End If
             Next
+            If OPT_DisplayPipes_Selected.Checked Then RemoveListBoxUnselectedItems(LST_ShowPipesJcts)
             LST_ShowPipesJcts.ClearSelected()
             LST_ShowPipesJcts.Visible = True
         End With

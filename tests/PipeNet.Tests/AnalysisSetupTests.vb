@@ -606,6 +606,43 @@ Public Class AnalysisSetupTests
         Assert.Empty(Dialogs.Messages)
     End Sub
 
+    ' The Design Alert Manager from pipe 1's window, a new pipe alert on pipe 2 (a second pipe from
+    ' J1 to J2) alone, Selected shown: Special for the pipes opens with pipe 2 alone ticked, and
+    ' pipe 1 ticked there too is listed and checked with pipe 2 after OK.
+    <Fact>
+    Public Sub DesignAlertSpecialPipesKeepsTheAlertsPipes()
+        BuildTwoPressureModel()
+        Assert.Equal("", New AFTAPI.AFTAPIService().AFTAPIAddPipe(2, 1, 2))
+        Dim Checked = Function(l As AFTCheckedListBox) String.Join(",", Enumerable.Range(0, l.Items.Count).Where(Function(i) l.GetItemChecked(i)).Select(Function(i) PipeObj(l.AFTList(i).Value).Number))
+        Dim Ticked As String = Nothing, Listed As String = Nothing
+        Dialogs.Answer(Of PipeForm)(Sub(f)
+                                        f.TAB_Specs.SelectedTab = f.TAB_DesignAlerts
+                                        f.BTN_DAManager.PerformClick()
+                                        f.BTN_Cancel.PerformClick()
+                                    End Sub)
+        Dialogs.Answer(Of DesignAlertMgrFrm)(Sub(f)
+                                                 f.BTN_CreateDesignAlert.PerformClick()
+                                                 f.LST_ShowPipesJcts.SetItemChecked(f.LST_ShowPipesJcts.AFTListGetIndex(PipeIndexFromTag(2)), True)
+                                                 f.OPT_DisplayPipes_Selected.Checked = True
+                                                 Dialogs.Answer(Of SelectSpecialForm)(Sub(g)
+                                                                                          Ticked = Checked(g.LST_ShowPipes)
+                                                                                          g.LST_ShowPipes.SetItemChecked(g.LST_ShowPipes.AFTListGetIndex(PipeIndexFromTag(1)), True)
+                                                                                          g.BTN_OK.PerformClick()
+                                                                                      End Sub)
+                                                 Try
+                                                     f.BTN_SelectSpecialPipes.PerformClick()
+                                                     Listed = Checked(f.LST_ShowPipesJcts)
+                                                 Finally
+                                                     f.BTN_CancelEdit.PerformClick()
+                                                     f.BTN_Cancel.PerformClick()
+                                                 End Try
+                                             End Sub)
+        FORMWorkspace.WorkspacePipeIndex = 1
+        OpenSpecWindow()
+        Assert.Equal("2", Ticked)
+        Assert.Equal("1,2", Listed)
+    End Sub
+
     ' The Solution Control's page that holds the advanced parameters (Special Controls).
     Private Shared Sub ShowAdvancedPage(ByVal frm As SolutionControlForm)
         Dim Page As Control = frm.BTN_AdvSetAsDefault.Parent
