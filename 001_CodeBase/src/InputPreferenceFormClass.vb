@@ -411,10 +411,10 @@ Partial Friend Class InputPreferenceForm
             For j = 0 To (.LST_ShowJcts.AFTList.Count - 1)
                 index = .LST_ShowJcts.AFTList(j).Value
                 FoundItem = LST_ShowJcts.AFTListGetIndex(index)
-                If .LST_ShowJcts.GetItemChecked(j) Then
-                    .LST_ShowJcts.SetItemChecked(FoundItem, True)
+                If LST_ShowJcts.GetSelected(FoundItem) Then
+                    .LST_ShowJcts.SetItemChecked(j, True)
                 Else
-                    .LST_ShowJcts.SetItemChecked(FoundItem, False)
+                    .LST_ShowJcts.SetItemChecked(j, False)
                 End If
             Next j
             Cursor.Current = Cursors.Default
@@ -449,11 +449,11 @@ Partial Friend Class InputPreferenceForm
             .AllowOnlyObjType = COMPDATA.objtypesEnum.objtypePipe
             For j = 0 To (.LST_ShowPipes.AFTList.Count - 1)
                 index = .LST_ShowPipes.AFTList(j).Value
-                FoundItem = .LST_ShowPipes.AFTListGetIndex(index)
-                If .LST_ShowPipes.GetItemChecked(j) Then
-                    .LST_ShowPipes.SetItemChecked(FoundItem, True)
+                FoundItem = LST_ShowPipes.AFTListGetIndex(index)
+                If LST_ShowPipes.GetSelected(FoundItem) Then
+                    .LST_ShowPipes.SetItemChecked(j, True)
                 Else
-                    .LST_ShowPipes.SetItemChecked(FoundItem, False)
+                    .LST_ShowPipes.SetItemChecked(j, False)
                 End If
             Next j
             Cursor.Current = Cursors.Default

@@ -514,6 +514,28 @@ Public Class WorkspaceDisplayTests
         Assert.Equal("2", Ticked)
     End Sub
 
+    ' View, Model Data: the preferences' junction list with J2 deselected, J1 alone shown; Special
+    ' for the junctions opens with J1 alone ticked, and its OK leaves J1 alone selected.
+    <Fact>
+    Public Sub ModelDataSpecialJunctionsKeepsTheShownJunctions()
+        BuildTwoPressureModel()
+        Dim Ticked As String = Nothing, Shown As String = Nothing
+        Dialogs.Answer(Of InputPreferenceForm)(Sub(frm)
+                                                   frm.TAB_Input.SelectedTab = frm.TAB_ShowSelected
+                                                   frm.LST_ShowJcts.SetSelected(frm.LST_ShowJcts.AFTListGetIndex(JctIndexFromTag(2)), False)
+                                                   Dialogs.Answer(Of SelectSpecialForm)(Sub(g)
+                                                                                            Ticked = String.Join(",", Enumerable.Range(0, g.LST_ShowJcts.Items.Count).Where(Function(i) g.LST_ShowJcts.GetItemChecked(i)).Select(Function(i) JctObj(g.LST_ShowJcts.AFTList(i).Value).Number))
+                                                                                            g.BTN_OK.PerformClick()
+                                                                                        End Sub)
+                                                   frm.BTN_SelectSpecialJcts.PerformClick()
+                                                   Shown = String.Join(",", frm.LST_ShowJcts.SelectedIndices.Cast(Of Integer).Select(Function(i) JctObj(frm.LST_ShowJcts.AFTList(i).Value).Number))
+                                                   frm.BTN_Cancel.PerformClick()
+                                               End Sub)
+        FORMMDI.MNU_ViewModelData()
+        Assert.Equal("1", Ticked)
+        Assert.Equal("1", Shown)
+    End Sub
+
     ' The base layer's options (or, Root 0, the first colour map layer's), opened by a click on
     ' its options cell on the layers tab.
     Private Shared Function BaseLayerOptions(Optional ByVal Root As Integer = 1) As Workspace_Layers_Setup_Form
