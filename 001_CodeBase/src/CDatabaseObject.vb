@@ -750,7 +750,7 @@ Friend Class CDatabaseObject
                                         If ShowComponentTypes Then
                                             .AFTListAdd(GetDBListNames(Index) & " - " & AllJctTypeObj.GetCustomHeader(CurrentPos), 200 + CurrentPos)
                                         Else
-                                            .AFTListAdd(GetDBListNames(Index), 1)
+                                            .AFTListAdd(GetDBListNames(Index), Index)
                                             Exit For
                                         End If
                                     End If
