@@ -535,19 +535,24 @@ Partial Module ComponentData
                         .ErrorFlag = ObjError
                         .ExcelErrorString = ExcelError
                         .RowNum = CellRow
-                        ' Only error-free rows carry the change data. For rows with an error, only
-                        ' the flag, message and row number are set here.
+                        ' Every row carries its object type, ID, parameter and change code, which
+                        ' the log shows for rows with an error too. Only error-free rows carry the
+                        ' new value and scenario; a row with an error gets scenario index 0 and is
+                        ' listed under the blank scenario path.
+                        .ObjType = objChangeType
+                        .ObjID = ObjID
+                        .PrameterID = ParamID
+                        .ChangeCode = ChangeCode
                         If ChangeOK And ObjError = chngerrNone Then
-                            .ObjType = objChangeType
-                            .ObjID = ObjID
-                            .PrameterID = ParamID
-                            .ChangeCode = ChangeCode
                             .NewSingleParam = ChangeSingle
                             .NewIntParam = ChangeInt
                             .NewStringParam = ChangeString
                             .ScenarioPath = ChangeScenario
                             .ScenarioIndex = ScenIndex
                             .ChangeValueAsString = CellText2
+                        Else
+                            .ScenarioIndex = 0
+                            ChangeScenario = ""
                         End If
                     End With
                     ' Every row marked for processing is stored, with or without an error; rows
