@@ -573,8 +573,8 @@ End Sub
 '=====================================================================
 Private Sub CheckAndSetUnits(ByVal unitName As String, _
                              ByVal familyType As Integer, _
-                             ByVal lastUsed As String, _
-                             ByVal flag As Integer)
+                             ByRef lastUsed As String, _
+                             ByRef flag As Integer)
 
     ' If no preferred units were determined
     If unitName = EMPTY_VALUE Then
