@@ -350,7 +350,7 @@ Partial Module Units
 
 	Private Const CAL_TO_KWHR As Double = 13.54857140736
 	Private Const KCAL_TO_KWHR As Double = CAL_TO_KWHR * 1000.0#
-	Private Const KJ_TO_KWHR As Double = 3600.0#
+	Private Const KJ_TO_KWHR As Double = 1.0# / 3600.0#
 	Private Const MJ_TO_KWHR As Double = 1000.0# * KJ_TO_KWHR
 	Private Const MWHR_TO_KWHR As Integer = 1000
 	Private Const WHR_TO_KWHR As Double = 1.0# / MWHR_TO_KWHR
