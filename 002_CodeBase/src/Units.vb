@@ -346,15 +346,15 @@ Partial Module Units
 	Friend Const KCAL_TO_BTU As Double = 3.968
 	Friend Const KJ_TO_BTU As Double = 0.9484607
 
-	Private Const BTU_TO_KWHR As Double = 3414.45852
+	Private Const BTU_TO_KWHR As Double = 1.0# / 3414.45852
 
-	Private Const CAL_TO_KWHR As Double = 13.54857140736
+	Private Const CAL_TO_KWHR As Double = CAL_TO_BTU * BTU_TO_KWHR
 	Private Const KCAL_TO_KWHR As Double = CAL_TO_KWHR * 1000.0#
 	Private Const KJ_TO_KWHR As Double = 1.0# / 3600.0#
 	Private Const MJ_TO_KWHR As Double = 1000.0# * KJ_TO_KWHR
 	Private Const MWHR_TO_KWHR As Integer = 1000
 	Private Const WHR_TO_KWHR As Double = 1.0# / MWHR_TO_KWHR
-	Private Const HPHR_TO_KWHR As Double = 8689250.6200368
+	Private Const HPHR_TO_KWHR As Double = HP_TO_BTUPS * HR_TO_SEC * BTU_TO_KWHR
 
 #End Region
 
