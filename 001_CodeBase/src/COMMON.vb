@@ -301,7 +301,7 @@ Module COMMON
             Dim myProcess As Process
             myProcess = Process.Start(FullPathName, CmdParams)
 
-            If myProcess.ExitCode = 0 Then 'success
+            If myProcess Is Nothing OrElse Not myProcess.HasExited OrElse myProcess.ExitCode = 0 Then 'success
                 Return True
             Else
                 Return False
