@@ -158,7 +158,7 @@ Friend Class ControlState
                     acl.SetItemChecked(i, False)
                 Next
                 For Each newItem As AFTListItem In mSelectedorChecked
-                    acl.SetItemChecked(acl.AFTListGetIndex(newItem.Value), True)
+                    acl.AFTListSetCheckedItem(newItem.Value, True)
                 Next
                 If mSelectedorChecked.Count > 0 Then acl.SelectedIndex = acl.AFTListGetIndex(mSelectedorChecked(mSelectedorChecked.Count - 1).Value)
             Case GetType(C1.Win.C1FlexGrid.Classic.C1FlexGridClassic)
