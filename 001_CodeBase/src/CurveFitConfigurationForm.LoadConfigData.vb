@@ -577,6 +577,8 @@ Partial Friend Class CurveFitConfigurationForm
 
                 End Select
 
+                TotalColWidth = TotalColWidth + .ColWidth(I)
+
                 .FixedAlignment(I) = AlignmentSettings.flexAlignCenterBottom
                 .ColAlignment(I) = AlignmentSettings.flexAlignRightBottom
 
