@@ -180,6 +180,40 @@ Partial Module WORKMOD
         End If
     End Sub
 
+    ' The extent of what is shown: the pipes' vertices, the junctions' centres and the annotations'
+    ' corners.
+    Private Sub MeasureExtent(PipeArr() As Integer, NumPipes As Integer, JctArr() As Integer, NumJcts As Integer, AnnotArr() As Integer,
+                              NumAnnots As Integer, ByRef MinX As Single, ByRef MaxX As Single, ByRef MinY As Single, ByRef MaxY As Single)
+        MinX = Single.MaxValue
+        MinY = Single.MaxValue
+        MaxX = Single.MinValue
+        MaxY = Single.MinValue
+        For i As Integer = 1 To NumPipes
+            With PipeObj(PipeArr(i))
+                For v As Integer = 1 To .NumVerticies
+                    MinX = Math.Min(MinX, .Xwksp(v))
+                    MaxX = Math.Max(MaxX, .Xwksp(v))
+                    MinY = Math.Min(MinY, .Ywksp(v))
+                    MaxY = Math.Max(MaxY, .Ywksp(v))
+                Next
+            End With
+        Next
+        For i As Integer = 1 To NumJcts
+            MinX = Math.Min(MinX, JctObj(JctArr(i)).CenterX)
+            MaxX = Math.Max(MaxX, JctObj(JctArr(i)).CenterX)
+            MinY = Math.Min(MinY, JctObj(JctArr(i)).CenterY)
+            MaxY = Math.Max(MaxY, JctObj(JctArr(i)).CenterY)
+        Next
+        For i As Integer = 1 To NumAnnots
+            With AnnotationMgr.Annotation(AnnotArr(i))
+                MinX = Math.Min(MinX, Math.Min(.X1, .X2))
+                MaxX = Math.Max(MaxX, Math.Max(.X1, .X2))
+                MinY = Math.Min(MinY, Math.Min(.Y1, .Y2))
+                MaxY = Math.Max(MaxY, Math.Max(.Y1, .Y2))
+            End With
+        Next
+    End Sub
+
     Public Function ZoomFitToWorkspace() As Integer
         Dim AnnotArr() As Integer
         Dim MaxY As Single
@@ -210,35 +244,7 @@ Partial Module WORKMOD
             FillPipeArray(ObjSelectEnum.ObjSelectWorkspaceVisible, PipeArr, NumPipes, False, -1)
             FillJctArray(ObjSelectEnum.ObjSelectWorkspaceVisible, JctArr, NumJcts, False, -1, 0)
             FillAnnotArray(ObjSelectEnum.ObjSelectWorkspaceVisible, AnnotArr, NumAnnots)
-            ' The extent: the shown pipes' vertices, junctions' centres and annotations' corners.
-            MinX = Single.MaxValue
-            MinY = Single.MaxValue
-            MaxX = Single.MinValue
-            MaxY = Single.MinValue
-            For i As Integer = 1 To NumPipes
-                With PipeObj(PipeArr(i))
-                    For v As Integer = 1 To .NumVerticies
-                        MinX = Math.Min(MinX, .Xwksp(v))
-                        MaxX = Math.Max(MaxX, .Xwksp(v))
-                        MinY = Math.Min(MinY, .Ywksp(v))
-                        MaxY = Math.Max(MaxY, .Ywksp(v))
-                    Next
-                End With
-            Next
-            For i As Integer = 1 To NumJcts
-                MinX = Math.Min(MinX, JctObj(JctArr(i)).CenterX)
-                MaxX = Math.Max(MaxX, JctObj(JctArr(i)).CenterX)
-                MinY = Math.Min(MinY, JctObj(JctArr(i)).CenterY)
-                MaxY = Math.Max(MaxY, JctObj(JctArr(i)).CenterY)
-            Next
-            For i As Integer = 1 To NumAnnots
-                With AnnotationMgr.Annotation(AnnotArr(i))
-                    MinX = Math.Min(MinX, Math.Min(.X1, .X2))
-                    MaxX = Math.Max(MaxX, Math.Max(.X1, .X2))
-                    MinY = Math.Min(MinY, Math.Min(.Y1, .Y2))
-                    MaxY = Math.Max(MaxY, Math.Max(.Y1, .Y2))
-                End With
-            Next
+            MeasureExtent(PipeArr, NumPipes, JctArr, NumJcts, AnnotArr, NumAnnots, MinX, MaxX, MinY, MaxY)
             With FORMWorkspace
                 WinHeight = FORMWorkspace.Height
                 ' The toolbox panel width is excluded so the fit covers only the visible drawing
@@ -300,35 +306,7 @@ Partial Module WORKMOD
             FillPipeArray(ObjSelectEnum.ObjSelectVisualReportVisible, PipeArr, NumPipes, False, -1)
             FillJctArray(ObjSelectEnum.ObjSelectVisualReportVisible, JctArr, NumJcts, False, -1, 0)
             FillAnnotArray(ObjSelectEnum.ObjSelectVisualReportVisible, AnnotArr, NumAnnots)
-            ' The extent: the shown pipes' vertices, junctions' centres and annotations' corners.
-            MinX = Single.MaxValue
-            MinY = Single.MaxValue
-            MaxX = Single.MinValue
-            MaxY = Single.MinValue
-            For i As Integer = 1 To NumPipes
-                With PipeObj(PipeArr(i))
-                    For v As Integer = 1 To .NumVerticies
-                        MinX = Math.Min(MinX, .Xwksp(v))
-                        MaxX = Math.Max(MaxX, .Xwksp(v))
-                        MinY = Math.Min(MinY, .Ywksp(v))
-                        MaxY = Math.Max(MaxY, .Ywksp(v))
-                    Next
-                End With
-            Next
-            For i As Integer = 1 To NumJcts
-                MinX = Math.Min(MinX, JctObj(JctArr(i)).CenterX)
-                MaxX = Math.Max(MaxX, JctObj(JctArr(i)).CenterX)
-                MinY = Math.Min(MinY, JctObj(JctArr(i)).CenterY)
-                MaxY = Math.Max(MaxY, JctObj(JctArr(i)).CenterY)
-            Next
-            For i As Integer = 1 To NumAnnots
-                With AnnotationMgr.Annotation(AnnotArr(i))
-                    MinX = Math.Min(MinX, Math.Min(.X1, .X2))
-                    MaxX = Math.Max(MaxX, Math.Max(.X1, .X2))
-                    MinY = Math.Min(MinY, Math.Min(.Y1, .Y2))
-                    MaxY = Math.Max(MaxY, Math.Max(.Y1, .Y2))
-                End With
-            Next
+            MeasureExtent(PipeArr, NumPipes, JctArr, NumJcts, AnnotArr, NumAnnots, MinX, MaxX, MinY, MaxY)
             With FORMVisual
                 WinHeight = FORMVisual.Height
                 ' This matches ZoomFitToWorkspace, except the full form width is used because

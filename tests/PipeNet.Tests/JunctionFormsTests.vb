@@ -1217,11 +1217,10 @@ Public Class JunctionFormsTests
         Assert.Equal(1.0!, JctObj(J).JValve.LossValueUser2)
     End Sub
 
-    ' A compressor on constraint set "Rise": the set renamed "Lift" in the Constraints window opened
-    ' from the compressor's window, then Cancel there and in the compressor's window, leaves the set
-    ' and the compressor both on "Rise" (the compressor kept "Lift", a set the model no longer had).
-    <Fact>
-    Public Sub CancelledConstraintSetRenameLeavesTheCompressorOnItsSet()
+    ' A compressor between the two pressure junctions on constraint set "Rise"; its window, opened
+    ' next, opens the Constraints window from its Sizing tab, where the set is picked and the menu
+    ' item given is clicked, then both windows are cancelled.
+    Private Function CompressorOnSetRiseWithConstraintsItem(Item As Func(Of PumpOptimizationForm, ToolStripItem)) As Integer
         BuildTwoPressureModel()
         Dim J As Integer = AddJunctionBetween(JunctionTypeEnum.PUMP)
         ' Automatic sizing is a licensed module: the test starts behind its check.
@@ -1235,9 +1234,18 @@ Public Class JunctionFormsTests
                                     End Sub)
         Dialogs.Answer(Of PumpOptimizationForm)(Sub(f)
                                                     f.LST_ConstraintDataSets.SelectedIndex = 0
-                                                    GetType(ToolStrip).GetMethod("OnItemClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.mEditConstraint, {New ToolStripItemClickedEventArgs(f.mRenameSet)})
+                                                    GetType(ToolStrip).GetMethod("OnItemClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.mEditConstraint, {New ToolStripItemClickedEventArgs(Item(f))})
                                                     f.BTN_Cancel.PerformClick()
                                                 End Sub)
+        Return J
+    End Function
+
+    ' A compressor on constraint set "Rise": the set renamed "Lift" in the Constraints window opened
+    ' from the compressor's window, then Cancel there and in the compressor's window, leaves the set
+    ' and the compressor both on "Rise" (the compressor kept "Lift", a set the model no longer had).
+    <Fact>
+    Public Sub CancelledConstraintSetRenameLeavesTheCompressorOnItsSet()
+        Dim J As Integer = CompressorOnSetRiseWithConstraintsItem(Function(f) f.mRenameSet)
         Dialogs.Answer(Of NameForm)(Sub(f)
                                         f.TXT_Name.Text = "Lift"
                                         f.BTN_OK.PerformClick()
@@ -1253,23 +1261,8 @@ Public Class JunctionFormsTests
     ' (the list named the junction whose index was the compressor's number, J1).
     <Fact>
     Public Sub ConstraintSetDeleteListsTheCompressorUsingIt()
-        BuildTwoPressureModel()
-        Dim J As Integer = AddJunctionBetween(JunctionTypeEnum.PUMP)
-        ' Automatic sizing is a licensed module: the test starts behind its check.
-        FORMMDI.APS_ANS_SizingMode = aps_ans_sizingmodeEnum.aps_ans_sizingmodeNetwork
-        PumpConstraints.CreateConstraintSet("Rise")
-        JctObj(J).JPump.AddConstraint("Rise")
+        Dim J As Integer = CompressorOnSetRiseWithConstraintsItem(Function(f) f.mDeleteSet)
         Dim Listed As String = Nothing
-        Dialogs.Answer(Of PumpForm)(Sub(f)
-                                        f.TAB_Specs.SelectedTab = f.TAB_Sizing
-                                        f.BTN_Constraints.PerformClick()
-                                        f.BTN_Cancel.PerformClick()
-                                    End Sub)
-        Dialogs.Answer(Of PumpOptimizationForm)(Sub(f)
-                                                    f.LST_ConstraintDataSets.SelectedIndex = 0
-                                                    GetType(ToolStrip).GetMethod("OnItemClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.mEditConstraint, {New ToolStripItemClickedEventArgs(f.mDeleteSet)})
-                                                    f.BTN_Cancel.PerformClick()
-                                                End Sub)
         Dialogs.Answer(Of InfoForm)(Sub(f)
                                         Listed = f.LST_Info.AFTList(f.LST_Info.AFTList.Count - 1).Name
                                         f.BTN_Cancel.PerformClick()
