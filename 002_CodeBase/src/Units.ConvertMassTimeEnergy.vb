@@ -286,7 +286,7 @@ Partial Module Units
             Case "kcal"
                 Convert_From_kW_hr = 1 / KCAL_TO_KWHR
             Case "kJ"
-                Convert_From_kW_hr = 3600.0#
+                Convert_From_kW_hr = 1 / KJ_TO_KWHR
             Case "kW-hr"
                 Convert_From_kW_hr = 1
             Case "MJ"
@@ -318,7 +318,7 @@ Partial Module Units
             Case "kcal"
                 Convert_To_kW_hr = KCAL_TO_KWHR
             Case "kJ"
-                Convert_To_kW_hr = 1 / 3600.0#
+                Convert_To_kW_hr = KJ_TO_KWHR
             Case "kW-hr"
                 Convert_To_kW_hr = 1
             Case "MJ"
