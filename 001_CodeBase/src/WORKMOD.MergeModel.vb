@@ -116,7 +116,7 @@ Partial Module WORKMOD
         Dim MergeAsDemo, FoundRawData As Boolean
         Dim JctNum, PipeNum As Integer
         Dim NumMergeScenarios, NumMergeJcts, NumMergePipes As Integer
-        Dim OrigMaxJct, OrigMaxPipe As Integer
+        Dim OrigMaxJct As Integer = MaxJctIndex, OrigMaxPipe As Integer = MaxPipeIndex
         Dim OldTag, NewTag, NewLabelIndex, ImageIndex As Integer
         Dim tJunct As CJctCommon
         Dim tPump As CJctPump

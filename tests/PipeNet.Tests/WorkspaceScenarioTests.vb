@@ -39,6 +39,21 @@ Public Class WorkspaceScenarioTests
         Assert.Equal(1, MaxPipeIndex)
     End Sub
 
+    ' File, Merge of the sample model with its scenario manager's heading taken out: the merge
+    ' stops with its message before it reads a junction, and the model keeps its own.
+    <Fact>
+    Public Sub MergeOfAFileWithoutScenariosKeepsTheModel()
+        BuildTwoPressureModel()
+        Dim Sample As String = IO.Path.Combine(IO.Path.GetDirectoryName(GetType(MDI_Form).Assembly.Location), "Sample.aro")
+        Dim NoScenarios As String = TempFile("NoScenarios.aro")
+        IO.File.WriteAllText(NoScenarios, IO.File.ReadAllText(Sample).Replace("[SCENARIO MANAGER]", ""))
+        Dialogs.AnswerFile(NoScenarios)
+        FORMMDI.MNU_FileMerge()
+        Assert.Equal({"An unknown error occurred during the merge process. Merge not performed."}, Dialogs.Messages)
+        Assert.Equal(2, MaxJctIndex)
+        Assert.Equal(1, MaxPipeIndex)
+    End Sub
+
     ' The scenario manager's Create Child, Load, Rename and Delete: a change made in the child
     ' stays in the child.
     <Fact>
