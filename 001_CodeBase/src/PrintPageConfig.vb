@@ -93,19 +93,19 @@ Public Class PrintPageConfig
         Select Case config.BoxPosition
             Case PrinterForm.BoxPositionEnum.Bottom
                 ' The preview page keeps 20 px on each side and reserves BoxHeight for the title
-                ' box. For example, a 338 px clip with BoxHeight 100 leaves 338 - 40 - 100 = 198
+                ' box. For example, a 338 px panel with BoxHeight 100 leaves 338 - 40 - 100 = 198
                 ' px of content height.
-                marginBounds = New Rectangle(e.ClipRectangle.X + 20, e.ClipRectangle.Y + 20, e.ClipRectangle.Width - 40, e.ClipRectangle.Height - 40 - config.BoxHeight)
+                marginBounds = New Rectangle(BottomPanel.ClientRectangle.X + 20, BottomPanel.ClientRectangle.Y + 20, BottomPanel.ClientRectangle.Width - 40, BottomPanel.ClientRectangle.Height - 40 - config.BoxHeight)
             Case PrinterForm.BoxPositionEnum.Top
-                marginBounds = New Rectangle(e.ClipRectangle.X + 20, e.ClipRectangle.Y + 20 + config.BoxHeight, e.ClipRectangle.Width - 40, e.ClipRectangle.Height - 40 - config.BoxHeight)
+                marginBounds = New Rectangle(BottomPanel.ClientRectangle.X + 20, BottomPanel.ClientRectangle.Y + 20 + config.BoxHeight, BottomPanel.ClientRectangle.Width - 40, BottomPanel.ClientRectangle.Height - 40 - config.BoxHeight)
             ' Any other BoxPosition leaves marginBounds as an empty rectangle.
             Case PrinterForm.BoxPositionEnum.None
-                marginBounds = New Rectangle(e.ClipRectangle.X + 20, e.ClipRectangle.Y + 20, e.ClipRectangle.Width - 40, e.ClipRectangle.Height - 40)
+                marginBounds = New Rectangle(BottomPanel.ClientRectangle.X + 20, BottomPanel.ClientRectangle.Y + 20, BottomPanel.ClientRectangle.Width - 40, BottomPanel.ClientRectangle.Height - 40)
         End Select
 
         ' Wraps the panel's Graphics in print-page arguments so the preview goes through the same
         ' PaintPage routine as printing.
-        Dim pagedata As New System.Drawing.Printing.PrintPageEventArgs(e.Graphics, marginBounds, e.ClipRectangle, pageSetting)
+        Dim pagedata As New System.Drawing.Printing.PrintPageEventArgs(e.Graphics, marginBounds, BottomPanel.ClientRectangle, pageSetting)
 
         config.PaintPage(pagedata, 1, 1, 4, 4, 1)
     End Sub

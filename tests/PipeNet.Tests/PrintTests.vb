@@ -156,4 +156,35 @@ Public Class PrintTests
         Assert.True(Copy.Cancelled)
     End Sub
 
+    ' The page set-up window's preview repainted only in its left half (another window moved off
+    ' it) draws there what the whole repaint draws: the page is laid out on the whole panel.
+    <Fact>
+    Public Sub PageSetUpPreviewPartlyRepainted()
+        Dim Whole As Drawing.Bitmap = Nothing, Part As Drawing.Bitmap = Nothing, Half As Drawing.Rectangle
+        Dialogs.Answer(Of PrintPageConfig)(Sub(f)
+                                               Half = New Drawing.Rectangle(0, 0, f.BottomPanel.Width \ 2, f.BottomPanel.Height)
+                                               Whole = PaintOf(f.BottomPanel, f.BottomPanel.ClientRectangle)
+                                               Part = PaintOf(f.BottomPanel, Half)
+                                               f.DialogResult = DialogResult.Cancel
+                                           End Sub)
+        Dim Setup As New PrintPageConfig With {.config = PrintPageConfigs(FORMMDI.PrimaryWindowActive).Clone}
+        Setup.ShowDialog()
+        For x As Integer = 0 To Half.Width - 1
+            For y As Integer = 0 To Half.Height - 1
+                If Whole.GetPixel(x, y).ToArgb() <> Part.GetPixel(x, y).ToArgb() Then Assert.Equal(Whole.GetPixel(x, y), Part.GetPixel(x, y))
+            Next
+        Next
+    End Sub
+
+    ' What the panel's Paint draws when the system repaints Clip of it.
+    Private Shared Function PaintOf(ByVal Panel As Panel, ByVal Clip As Drawing.Rectangle) As Drawing.Bitmap
+        Dim Picture As New Drawing.Bitmap(Panel.Width, Panel.Height)
+        Using g As Drawing.Graphics = Drawing.Graphics.FromImage(Picture)
+            g.Clear(Drawing.Color.White)
+            g.SetClip(Clip)
+            GetType(Control).GetMethod("OnPaint", Hidden).Invoke(Panel, {New PaintEventArgs(g, Clip)})
+        End Using
+        Return Picture
+    End Function
+
 End Class
