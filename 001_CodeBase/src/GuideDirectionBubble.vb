@@ -57,6 +57,8 @@ Public Class GuideDirectionBubble
             Case pointDirectionEnum.Left
 
                 pbRight.Image = RENVEVIAJunctionImages.ReplaceColor(My.Resources.guideleftarrowyellow, GuideSettings.DirectionBubbleArrowColor)
+                pbRight.Dock = DockStyle.Top
+                Me.Location = loc
             Case pointDirectionEnum.RightBottom
 
                 pbRight.Image = RENVEVIAJunctionImages.ReplaceColor(My.Resources.guiderightarrowyellow, GuideSettings.DirectionBubbleArrowColor)
