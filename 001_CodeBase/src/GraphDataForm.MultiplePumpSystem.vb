@@ -230,6 +230,9 @@ Partial Friend Class GraphDataForm
 				JctObjValve(PumpIndex).CopyMeFrom(JctObj(JctIndex), 5)
 			End With
 		Next PumpIndex
+		' From here on the pumps and valves are changed, so any error is shown and the error exit
+		' puts them back from the snapshots.
+		On Error GoTo L10
 		ReportUnits = cmb_PvSXUnits.Text
 		HeadUnits = cmb_PvSYUnits.Text
 		' Both are fixed at 1, so the mass-flow and pressure branches below are the ones taken.
@@ -697,6 +700,8 @@ Partial Friend Class GraphDataForm
 		'  ERROR RESPONSES
 		'=========================================================================
 L1:
+		' An error in the restore itself is not trapped again, so it cannot loop back here.
+		On Error GoTo 0
 		Graph.FormGraphCancel.DisplayStatus("", True)
 		For PumpIndex = 1 To NumberOfLastPoint
 			JctObj(PumpChartIndex(PumpIndex)).CopyMeFrom(TempPumpObj(PumpIndex), 5)
