@@ -592,6 +592,14 @@ Partial Friend Class GraphDataForm
 				' ratio, for example 200 x 0.9 x 1.0 = 180.
 				PumpData(i).FlowEndOfCurve = JctPump.PumpConfig(CInt(JctPump.CurrentConfig)).RunoutFlow * setValue * JctPump.ImpellerRatio
 				If JctPump.PumpConfig(CInt(JctPump.CurrentConfig)).RunoutFlowUnits <> units Then
+					' The runout flow is in the curve's own units and is turned into the graph's mass
+					' flow units: 2.16 lbm/hr gives 0.0006 lbm/sec. A volume flow goes through the
+					' density in the pump's first pipe.
+					If JctPump.PumpConfig(CInt(JctPump.CurrentConfig)).RunoutFlowType = FlowTypeEnum.TYPE_VOLFLOW Then
+						PumpData(i).FlowEndOfCurve = PumpData(i).FlowEndOfCurve * Convert_To_CFS(JctPump.PumpConfig(CInt(JctPump.CurrentConfig)).RunoutFlowUnits) * DensityStaticInPipe(JctObj(tempJctIndex).PipeIndex(1), 2, -1.0E+20) * Convert_from_lbm_s(units)
+					Else
+						PumpData(i).FlowEndOfCurve = PumpData(i).FlowEndOfCurve * Convert_To_lbm_s(JctPump.PumpConfig(CInt(JctPump.CurrentConfig)).RunoutFlowUnits) * Convert_from_lbm_s(units)
+					End If
 				End If
 			End If
 			JctPump = Nothing

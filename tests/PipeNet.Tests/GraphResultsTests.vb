@@ -212,6 +212,27 @@ Public Class GraphResultsTests
         Assert.True(SolverConverged, SolverMessage)
     End Sub
 
+    ' Compressor J3 as above, its curve ending at 2.16 lbm/hr (the End of Curve the compressor
+    ' window keeps): the automatic flow range of its curve runs to 2.16 / 3600 = 6E-4 lbm/sec,
+    ' the end in the graph's units, not 2.16 lbm/sec.
+    <Fact>
+    Public Sub AutomaticFlowRangeEndsAtTheRunoutFlowInTheGraphsUnits()
+        BuildTwoPressureModel(15.0!)
+        AddCompressor(3, 0.5!, 0.04!)
+        With JctObj(JctIndexFromTag(3)).JPump.PumpConfig(1)
+            .RunoutFlowType = 1 : .RunoutFlow = 2.16 : .RunoutFlowUnits = "lbm/hr"
+        End With
+        RunAndShowGraphs()
+        With FORMGraphData
+            .tab_Specs.SelectedTabPage = .tab_PvS
+            .lst_PvSSinglePumps.SelectedIndex = 0
+            Assert.True(.opt_PvSFlowRangeAutomatic.Checked)
+            Assert.Equal("lbm/sec", .cmb_PvSXUnits.Text)
+            Assert.Equal(0.0006, CDbl(.txt_PvSFlowEnd.Text), 6)
+        End With
+        Assert.Empty(Dialogs.Messages)
+    End Sub
+
     ' Junction stagnation temperature, its parameter checked from the keyboard (selected, then
     ' space): adiabatic pipes keep the 68 deg. F of the supplies at every junction, plotted in the
     ' Output window's deg. F (not 527.67 deg. R), under the parameter's name (not "Series 0").
