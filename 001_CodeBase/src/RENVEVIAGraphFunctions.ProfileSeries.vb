@@ -322,10 +322,10 @@ Partial Module RENVEVIAGraphFunctions
             ' ========================================================================================
             ' Handle standard profile series
             For Each ValueType In ElementsInSeries.Keys
-                ' At most one of SteadyState and AnimateOutfile is ever present. One is added only
-                ' for TimeStep < 0 and the other only for TimeStep >= 0, so CurrentTotalLength and
-                ' M advance once per pipe even though they are not reset between value types.
-                If ValueType = paramValEnum.paramValSteadyState Or ValueType = paramValEnum.paramValAnimateOutfile Then
+                ' At most one of SteadyState and the animated types is ever present. One is added
+                ' only for TimeStep < 0 and the other only for TimeStep >= 0, so CurrentTotalLength
+                ' and M advance once per pipe even though they are not reset between value types.
+                If ValueType = paramValEnum.paramValSteadyState Or ValueType = paramValEnum.paramValAnimateOutfile Or ValueType = paramValEnum.paramValAnimateSolver Then
                     Dim ProfileData As ProfileSeriesRawData = ElementsInSeries(ValueType)
                     For Each PipeIndex In Instruction.ProfilePlotFlowPathByGroupName(GroupName).PipeIndices
                         Dim PipeNumber As Integer = PipeObj(PipeIndex).Number
@@ -501,7 +501,7 @@ Partial Module RENVEVIAGraphFunctions
         FromSolver = False
 
         Select Case ValueType
-            Case paramValEnum.paramValSteadyState, paramValEnum.paramValAnimateOutfile
+            Case paramValEnum.paramValSteadyState, paramValEnum.paramValAnimateOutfile, paramValEnum.paramValAnimateSolver
                 ' -1 means no time step was given, and step 0 is read.
                 If TimeStep = -1 Then TimeStep = 0
                 ' PipeSection is already direction-adjusted, so section 0 is the pipe's own inlet
