@@ -91,13 +91,13 @@ Partial Module RENVEVIAGraphFunctions
                                 ' flow path and linked parameter.
                                 graphData.Series.AddRange(BuildAllDesignAlertSeriesForParam(CType(Instruction, RENVEVIAGraphInstruction_Standard), paramInfo, graphData.Series(0).XData, 1, flowPathName))
                                 For Each paramLink In paramInfo.LinkedParameters
-                                    graphData.Series.AddRange(BuildAllDesignAlertSeriesForParam(CType(Instruction, RENVEVIAGraphInstruction_Standard), paramLink, graphData.Series(0).XData, 2, flowPathName))
+                                    graphData.Series.AddRange(BuildAllDesignAlertSeriesForParam(CType(Instruction, RENVEVIAGraphInstruction_Standard), paramLink, graphData.Series(0).XData, If(CombineAxes(CType(Instruction, RENVEVIAGraphInstruction_Standard), paramInfo) = True, 1, 2), flowPathName))
                                 Next
                             Next
                         Else
                             graphData.Series.AddRange(BuildAllDesignAlertSeriesForParam(CType(Instruction, RENVEVIAGraphInstruction_Standard), paramInfo, graphData.Series(0).XData, 1))
                             For Each paramLink In paramInfo.LinkedParameters
-                                graphData.Series.AddRange(BuildAllDesignAlertSeriesForParam(CType(Instruction, RENVEVIAGraphInstruction_Standard), paramLink, graphData.Series(0).XData, 2))
+                                graphData.Series.AddRange(BuildAllDesignAlertSeriesForParam(CType(Instruction, RENVEVIAGraphInstruction_Standard), paramLink, graphData.Series(0).XData, If(CombineAxes(CType(Instruction, RENVEVIAGraphInstruction_Standard), paramInfo) = True, 1, 2)))
                             Next
                         End If
                     End If
