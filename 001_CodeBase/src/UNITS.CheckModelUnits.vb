@@ -333,7 +333,7 @@ Partial Module UNITS
 							With JctObj(iJct).JPump.PumpConfig(iPump)
 								CheckAndSetUnits(.ImpellerDiaUnits, SysUnit.LengthUnits, UnitFlags(SysUnit.LengthUnits), UnitError)
 								If UnitError > 0 Then ErrLocation = ErrLocation & vbCrLf & "Jct #" & JctNum & " Impeller Diameter" & JctObj(iJct).JPump.PumpConfig(iPump).ImpellerDiaUnits
-								CheckFlowUnits(iJct, .RunoutFlowType, CommonStrings.ToSTR(.RunoutFlow), UnitFlags, "Runout Flow", ErrLocation)
+								CheckFlowUnits(iJct, .RunoutFlowType, .RunoutFlowUnits, UnitFlags, "Runout Flow", ErrLocation)
 							End With
 						Next
 						' Seal drags are 1-based too; a NumSealDrags of 0 checks none.
