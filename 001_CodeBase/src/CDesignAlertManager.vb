@@ -1833,7 +1833,7 @@ ErrHandler:
         Dim ExpectedFileVersionNum As Integer
         Dim NumSetsInFile As Integer
         Dim NumFileObjRecs As Integer
-        Dim I As Integer
+        Dim I, J As Integer
         Dim LoadSetID As Integer
 
         If NumRecords = 0 Then Exit Sub
@@ -1866,9 +1866,18 @@ ErrHandler:
                     '  set which has the same index
                     DAIndex = GetDAIndexFromSetID(LoadSetID)
                     ' A set whose ID is no longer in the model is skipped. Its hits are not given
-                    ' to whichever set now has that index.
-                    If DAIndex > 0 Then _
-                       DesignAlertSet(DAIndex).SetOutFileRecArray(NumRecords, OutFileRecs, NumFileObjRecs, OutFileRecPtr)
+                    ' to whichever set now has that index, and its records (parameter count, then
+                    ' per parameter its parameter, object type and item count and the items'
+                    ' records) are stepped over so the sets after it read their own.
+                    If DAIndex > 0 Then
+                        DesignAlertSet(DAIndex).SetOutFileRecArray(NumRecords, OutFileRecs, NumFileObjRecs, OutFileRecPtr)
+                    Else
+                        OutFileRecPtr = OutFileRecPtr + 1
+                        For J = 1 To OutFileRecs(OutFileRecPtr)
+                            OutFileRecPtr = OutFileRecPtr + 3
+                            OutFileRecPtr = OutFileRecPtr + OutFileRecs(OutFileRecPtr) * NumFileObjRecs
+                        Next J
+                    End If
                 Next I
             End If
 
