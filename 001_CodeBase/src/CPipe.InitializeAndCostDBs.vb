@@ -720,6 +720,8 @@ Partial Friend Class CPipe
                 Else
                     GoPipe.Label.SCLabelText = ""
                 End If
+            Else
+                GoPipe.Label.SCLabelText = ""
             End If
 
             ' Symbols are prepended. With all three set, the text reads goal symbol, variable

@@ -456,6 +456,18 @@ Public Class AnalysisSetupTests
         Assert.Equal(2.5, GSCData.DOTCtrlData(DOTCtrlEnum.DOTCtrlObjScaleValue).ParamVal)
     End Sub
 
+    ' The goal seek of GoalSeekWithTwoVariablesMeetsTwoGoals (a goal on pipe 2's inlet pressure)
+    ' with the closed symbols turned off in the workspace preferences: pipe 2's label, updated
+    ' twice, carries the goal symbol "G" once (each update put one more "G" in front).
+    <Fact>
+    Public Sub GoalSymbolOnAPipeLabelIsShownOnce()
+        WorkspacePref.UseClosedSymbols = 0
+        SetTwoGoalsOnTwoVariables()
+        PipeObj(2).UpdateLabel()
+        PipeObj(2).UpdateLabel()
+        Assert.Equal("G", PipeObj(2).GoPipe.AFTLabel.SCLabelText)
+    End Sub
+
     ' J1 24 psia at 0 ft, J2 15 psia at 2500 ft (its window), 1800 ft of 0.12 ft pipe (A = 0.011310
     ' ft2), air at 68 deg. F: pipe 1's window opened by a double-click on its goal row in Goal Seek
     ' & Control and closed by its OK keeps its ends at the junctions' elevations (they were set to
