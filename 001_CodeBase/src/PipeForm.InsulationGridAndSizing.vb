@@ -588,7 +588,7 @@ ExitFunction:
                         End If
                 End Select
                 ' Only a positive thickness is written. Zero or less leaves the cell blank.
-                If CSng(TXT_InsulationThickness.Text) > 0 Then
+                If Not EmptyString(TXT_InsulationThickness.Text) AndAlso CSng(TXT_InsulationThickness.Text) > 0 Then
                     GRD_HeatTransfer.TextMatrix(3, 4) = TXT_InsulationThickness.Text
                 Else
                     GRD_HeatTransfer.TextMatrix(3, 4) = ""

@@ -628,5 +628,30 @@ Public Class PipeFormsTests
         Assert.Equal("Insulation Database: Beta Wrap", Shown)
     End Sub
 
+    ' Pipe window, heat transfer: custom insulation "Beta Wrap" chosen with the thickness box left
+    ' empty, then the conduction model: the heat transfer grid takes it as its one insulation, row
+    ' 3 with the name and a blank thickness (converting the empty box threw, the grid kept none).
+    <Fact>
+    Public Sub InsulationWithAnEmptyThicknessGoesIntoTheHeatTransferGrid()
+        BuildTwoPressureModel()
+        Dim Wrap As New CInsulation
+        Wrap.Name = "Beta Wrap"
+        AddCustomInsulation(Wrap)
+        Dim Shown As String = Nothing
+        Dialogs.Answer(Of PipeForm)(Sub(frm)
+                                        frm.CMB_HeatTransferModel.SelectedIndex = frm.CMB_HeatTransferModel.AFTListGetIndex(1)
+                                        frm.CMB_InsulationType.SelectedIndex = 1
+                                        frm.CMB_InsulationDataSource.SelectedIndex = frm.CMB_InsulationDataSource.FindStringExact("Insulation Database")
+                                        frm.CMB_InsulationDataName.SelectedIndex = frm.CMB_InsulationDataName.FindStringExact("Beta Wrap")
+                                        frm.CMB_HeatTransferModel.SelectedIndex = frm.CMB_HeatTransferModel.AFTListGetIndex(2)
+                                        Shown = frm.CMB_NumInsulations.AFTListSelectedValue & ": " & frm.GRD_HeatTransfer.TextMatrix(3, 3) & ", " & frm.GRD_HeatTransfer.TextMatrix(3, 4)
+                                        frm.BTN_Cancel.PerformClick()
+                                    End Sub)
+        FORMWorkspace.WorkspacePipeIndex = 1
+        OpenSpecWindow()
+        Assert.Empty(Dialogs.Messages)
+        Assert.Equal("1: Beta Wrap, ", Shown)
+    End Sub
+
 
 End Class
