@@ -660,7 +660,8 @@ GetKeyError:
 
                 Count = Count + 1
                 CutPos = 1
-                Do Until (Mid(OutString, CutPos, 1) = " ") And ((AForm.CreateGraphics().MeasureString(Left(OutString, CutPos), AForm.Font).Width <= MaxWidth) > MaxWidth)
+                BreakPos = 0
+                Do Until (Mid(OutString, CutPos, 1) = " " Or CutPos = Len(OutString)) And (AForm.CreateGraphics().MeasureString(Left(OutString, CutPos), AForm.Font).Width > MaxWidth)
                     If Mid(OutString, CutPos, 1) = " " Then
                         BreakPos = CutPos
                     End If
