@@ -29,9 +29,9 @@ Partial Friend Class MaterialEditForm
         L_TypeIndex = GetTypeIndex()
         L_FrictionDataSetIndex = GetFrictionIndex()
 
-        ' In EXE_Mode, runtime errors from here on continue with the next statement instead of
-        ' stopping the handler.
-        If EXE_Mode Then On Error Resume Next
+        ' In EXE_Mode, a runtime error from here on is reported and the handler stops without
+        ' marking the database changed.
+        If EXE_Mode Then On Error GoTo ErrFrm
 
         If LVW_FrictionDataSets.SelectedItems.Count = 0 Then
             'plse select a data series to edit
@@ -157,7 +157,10 @@ Partial Friend Class MaterialEditForm
 
 Skip_Edit:
         Frm.Dispose()
+        Exit Sub
 
+ErrFrm:
+        HandleError("BTN_EditFrictionDataSet_Click", "MaterialEditForm")
     End Sub
 
     Private Sub BTN_DeleteFrictionDataSet_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BTN_DeleteFrictionDataSet.Click
