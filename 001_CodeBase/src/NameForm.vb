@@ -12,9 +12,10 @@ Friend Class NameForm
         If EXE_Mode Then On Error Resume Next
 
         ContactMode = True
-        BTN_OK.Top = TXT_Phone.Top + TXT_Phone.Height + 5
-        BTN_Cancel.Top = TXT_Phone.Top + TXT_Phone.Height + 5
-        Call SetFormHeight(Me, BTN_OK, 10)
+        ' The buttons sit in pnlOK, docked under the name box; it goes below the location box.
+        pnlOK.Dock = DockStyle.None
+        pnlOK.Top = TXT_Location.Top + TXT_Location.Height + 5
+        Call SetFormHeight(Me, pnlOK, 10)
 
         LBL_Phone.Visible = True
         TXT_Phone.Visible = True
