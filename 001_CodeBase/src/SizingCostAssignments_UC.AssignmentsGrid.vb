@@ -696,6 +696,8 @@ Partial Class SizingCostAssignments_UC
                 groupEnum = CGroup.grouptypeEnum.grouptypeCommonSize
             Case sizecostTypeEnum.sizecostPumps
                 groupEnum = CGroup.grouptypeEnum.grouptypeMaxCostPumpMaterial
+            Case sizecostTypeEnum.sizecostCVs
+                groupEnum = CGroup.grouptypeEnum.grouptypeMaxCostCVMaterial
 
         End Select
 
