@@ -33,10 +33,10 @@ Partial Friend Class PumpForm
         GRD_TransientData_FirstTransient.Clear()
         GRD_TransientData_SecondTransient.Clear()
 
-        ' Any runtime error from here on jumps to PROC_EXIT, which skips the rest of the fill but
-        ' still clears LoadFlag. The transient grids above are cleared first, so they stay empty
-        ' even when the load fails.
-        On Error GoTo PROC_EXIT
+        ' Any runtime error from here on jumps to ErrorHandler, which reports it and goes on to
+        ' PROC_EXIT: the rest of the fill is skipped but LoadFlag is still cleared. The transient
+        ' grids above are cleared first, so they stay empty even when the load fails.
+        On Error GoTo ErrorHandler
 
         'Setup junction information
         SetupJctName(Me)
@@ -658,8 +658,8 @@ PROC_EXIT:
         LoadFlag = False
         Exit Sub
 ErrorHandler:
-        Stop
-        Resume Next
+        MsgBox("The compressor/fan data could not all be loaded." + ControlChars.NewLine + Err.Description, MsgBoxStyle.Exclamation, AFTAppName)
+        Resume PROC_EXIT
 
     End Sub
 #End Region
