@@ -365,6 +365,9 @@ Partial Friend Class PumpForm
             OPT_Stagnation_Static.Checked = True
         End If
 
+        ' The efficiency grid is given a row for every stored point (an imported table can be
+        ' longer than the grid a new window has); rows already there stay.
+        CommonControls.SetGridMaxRows(GRD_EfficiencyData, Max(CurrentPump.MotorEfficiency.NumDataPoints, CurrentPump.VFDEfficiency.NumDataPoints) + 1)
         LoadEffGridHeaders()
 
         'Number of pumps options

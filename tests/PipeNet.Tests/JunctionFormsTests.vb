@@ -894,6 +894,25 @@ Public Class JunctionFormsTests
         Assert.Equal(12.5!, JctObj(J).Elevation)
     End Sub
 
+    ' A compressor at 12.5 ft with 60 motor efficiency points (an imported table grows the grid
+    ' to that; a new window's grid has 50 rows) opens with its whole data: OK keeps its elevation
+    ' and all 60 points.
+    <Fact>
+    Public Sub CompressorWithALongEfficiencyTableOpensWithItsData()
+        BuildTwoPressureModel()
+        Dim J As Integer = AddJunctionBetween(JunctionTypeEnum.PUMP)
+        JctObj(J).Elevation = 12.5
+        JctObj(J).ElevationUnits = "feet"
+        For N As Integer = 1 To 60
+            JctObj(J).JPump.AddMotorEff(5 * N, 90)
+        Next
+        Dialogs.Answer(Of PumpForm)(Sub(f) f.BTN_OK.PerformClick())
+        OpenJunctionWindow(J)
+        Assert.Empty(Dialogs.Messages)
+        Assert.Equal(12.5!, JctObj(J).Elevation)
+        Assert.Equal(60, JctObj(J).JPump.MotorEfficiency.NumDataPoints)
+    End Sub
+
     ' Compressor J2 (SolverTests.BuildJunctionModel: 20 psia, 50 ft x 0.1 ft, J2, 50 ft x 0.1 ft,
     ' 14.7 psia) set in its window to a fixed flow with the flow box left empty is undefined:
     ' Analysis > Run shows the checklist and runs nothing. With 0.15 lbm/sec typed it runs. Hand
