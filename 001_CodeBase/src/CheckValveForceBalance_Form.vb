@@ -239,8 +239,8 @@ Partial Public Class CheckValveForceBalance_Form
         Dim Row As Integer
         Dim Col As Integer
         Dim TempArray(2) As Single
-        ' -1 means no incomplete row was found. If every grid row holds numbers it stays -1, and
-        ' Case Else skips the endpoint checks entirely.
+        ' -1 means no incomplete row was found. If every grid row holds numbers, the table ends at
+        ' the grid's last row.
         Dim LastRowOfData As Integer = -1
 
         '-----------------------------------
@@ -277,6 +277,7 @@ Partial Public Class CheckValveForceBalance_Form
                     End If
                 End If
             Next
+            If LastRowOfData < 0 Then LastRowOfData = .Rows - 1
 
             Dim ValveLossLabel As String
             If OPT_SwingCheck.Checked Then
