@@ -36,6 +36,7 @@ Friend Class GlobalJctCommonForm
         End If
 		
 		Call TransferJctCommonData(Me)
+		If CloseFormFlag = False Then Exit Sub
 		
 		Me.DialogResult = System.Windows.Forms.DialogResult.OK
     	Me.Close()
@@ -113,8 +114,10 @@ Friend Class GlobalJctCommonForm
 	
 	Private Sub TransferJctCommonData(ByRef CurrentForm As System.Windows.Forms.Form)
 		
-		' Outside EXE_Mode an error jumps to CleanUp; fields already copied keep their new values.
-		' In EXE_Mode each failing statement is skipped instead.
+		' Outside EXE_Mode an error jumps to CleanUp, which reports it and clears CloseFormFlag, so
+		' OK leaves the window open; fields already copied keep their new values until OK copies
+		' them again or Cancel drops the edit junction. In EXE_Mode each failing statement is
+		' skipped instead.
 		On Error GoTo CleanUp
 		If EXE_Mode Then On Error Resume Next
 		
@@ -177,8 +180,11 @@ Friend Class GlobalJctCommonForm
 		
 		' Only the local reference is dropped; JctObj(0) keeps the changes.
 		TempJctCommon = Nothing
+		Exit Sub
 		
 CleanUp: 
+		MsgBox("The junction data could not be saved." + ControlChars.NewLine + Err.Description, MsgBoxStyle.Exclamation, AFTAppName)
+		CloseFormFlag = False
 	End Sub
 
     Private Sub OPT_InitialHead_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles OPT_InitialHead.CheckedChanged
