@@ -30,7 +30,7 @@ Partial Friend Class CJctSpray
     Public SpargerHolesSolver As Integer
     Public ExitPressureSolver As Single
     Public ExitFlowrate As Single
-    Public RSpray As Single 'resistance: pressure = RSpray * flow^2 + exit pressure
+    Public RSpray As Single 'resistance: pressure = RSpray * flow * |flow| + exit pressure
     Public TransientExists As Boolean
 
     ' Parameters a transient event can watch.
@@ -457,9 +457,10 @@ Partial Friend Class CJctSpray
                     ExitFlowrate = -PipeObj(PumpIndex).OutputFlowPipe
                 End If
 
-                ' Pressure is RSpray·Q² plus the exit pressure. For example, RSpray 2, Q 3 and
-                ' exit 14.7 give 32.7. Because Q is squared, reverse flow gives the same pressure.
-                .TransientJctPressure = RSpray * ExitFlowrate ^ 2 + ExitPressureSolver
+                ' Pressure is RSpray·Q·|Q| plus the exit pressure. For example, RSpray 2 and exit
+                ' 14.7 give 32.7 for Q 3, and 12.7 for reverse flow Q -1 (drawn in from the exit,
+                ' so below it), as the signed inverse below for more pipes has it.
+                .TransientJctPressure = RSpray * ExitFlowrate * Math.Abs(ExitFlowrate) + ExitPressureSolver
 
             Else
                 DeltaP = JctObj(ParentJctIndex).OutputPressureStag - ExitPressureSolver
