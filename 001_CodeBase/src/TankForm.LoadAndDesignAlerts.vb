@@ -372,8 +372,8 @@ Partial Class TankForm
     Private Sub GRD_TankVolume_SelChange(ByVal sender As Object, ByVal e As System.EventArgs) Handles GRD_TankVolume.SelChange
         Dim row As Integer = GRD_TankVolume.Row
 
-        Me.LBL_TankVolume.Text = "Accumulated Volume:" & vbCrLf & row
-        Me.LBL_TankLevel.Text = "Liquid Height:" & vbCrLf & row
+        Me.LBL_TankVolume.Text = "Accumulated Volume:" & vbCrLf & GRD_TankVolume.get_TextMatrix(row, 2)
+        Me.LBL_TankLevel.Text = "Liquid Height:" & vbCrLf & GRD_TankVolume.get_TextMatrix(row, 1)
 
     End Sub
 
