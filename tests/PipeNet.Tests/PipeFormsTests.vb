@@ -604,27 +604,13 @@ Public Class PipeFormsTests
     ' the first, "Alpha Wrap", showed).
     <Fact>
     Public Sub InsulationNameComesBackFromTheHeatTransferGrid()
-        BuildTwoPressureModel()
-        For Each Name As String In {"Alpha Wrap", "Beta Wrap"}
-            Dim Wrap As New CInsulation
-            Wrap.Name = Name
-            AddCustomInsulation(Wrap)
-        Next
         Dim Shown As String = Nothing
-        Dialogs.Answer(Of PipeForm)(Sub(frm)
-                                        frm.CMB_HeatTransferModel.SelectedIndex = frm.CMB_HeatTransferModel.AFTListGetIndex(1)
-                                        frm.CMB_InsulationType.SelectedIndex = 1
-                                        frm.CMB_InsulationDataSource.SelectedIndex = frm.CMB_InsulationDataSource.FindStringExact("Insulation Database")
-                                        frm.CMB_InsulationDataName.SelectedIndex = frm.CMB_InsulationDataName.FindStringExact("Beta Wrap")
-                                        frm.TXT_InsulationThickness.Text = "1"
-                                        frm.CMB_HeatTransferModel.SelectedIndex = frm.CMB_HeatTransferModel.AFTListGetIndex(2)
-                                        frm.CMB_HeatTransferModel.SelectedIndex = frm.CMB_HeatTransferModel.AFTListGetIndex(1)
-                                        Shown = frm.CMB_InsulationDataSource.Text & ": " & frm.CMB_InsulationDataName.Text
-                                        frm.BTN_Cancel.PerformClick()
-                                    End Sub)
-        FORMWorkspace.WorkspacePipeIndex = 1
-        OpenSpecWindow()
-        Assert.Empty(Dialogs.Messages)
+        InsulatePipeWithBetaWrap({"Alpha Wrap", "Beta Wrap"}, Sub(frm)
+                                                                 frm.TXT_InsulationThickness.Text = "1"
+                                                                 frm.CMB_HeatTransferModel.SelectedIndex = frm.CMB_HeatTransferModel.AFTListGetIndex(2)
+                                                                 frm.CMB_HeatTransferModel.SelectedIndex = frm.CMB_HeatTransferModel.AFTListGetIndex(1)
+                                                                 Shown = frm.CMB_InsulationDataSource.Text & ": " & frm.CMB_InsulationDataName.Text
+                                                             End Sub)
         Assert.Equal("Insulation Database: Beta Wrap", Shown)
     End Sub
 
@@ -633,25 +619,34 @@ Public Class PipeFormsTests
     ' 3 with the name and a blank thickness (converting the empty box threw, the grid kept none).
     <Fact>
     Public Sub InsulationWithAnEmptyThicknessGoesIntoTheHeatTransferGrid()
-        BuildTwoPressureModel()
-        Dim Wrap As New CInsulation
-        Wrap.Name = "Beta Wrap"
-        AddCustomInsulation(Wrap)
         Dim Shown As String = Nothing
+        InsulatePipeWithBetaWrap({"Beta Wrap"}, Sub(frm)
+                                                    frm.CMB_HeatTransferModel.SelectedIndex = frm.CMB_HeatTransferModel.AFTListGetIndex(2)
+                                                    Shown = frm.CMB_NumInsulations.AFTListSelectedValue & ": " & frm.GRD_HeatTransfer.TextMatrix(3, 3) & ", " & frm.GRD_HeatTransfer.TextMatrix(3, 4)
+                                                End Sub)
+        Assert.Equal("1: Beta Wrap, ", Shown)
+    End Sub
+
+    ' BuildTwoPressureModel with the custom insulations Names; the pipe window, its convective
+    ' model insulated with "Beta Wrap" from the insulation database, then Act, then Cancel.
+    Private Shared Sub InsulatePipeWithBetaWrap(ByVal Names As String(), ByVal Act As Action(Of PipeForm))
+        BuildTwoPressureModel()
+        For Each Name As String In Names
+            Dim Wrap As New CInsulation
+            Wrap.Name = Name
+            AddCustomInsulation(Wrap)
+        Next
         Dialogs.Answer(Of PipeForm)(Sub(frm)
                                         frm.CMB_HeatTransferModel.SelectedIndex = frm.CMB_HeatTransferModel.AFTListGetIndex(1)
                                         frm.CMB_InsulationType.SelectedIndex = 1
                                         frm.CMB_InsulationDataSource.SelectedIndex = frm.CMB_InsulationDataSource.FindStringExact("Insulation Database")
                                         frm.CMB_InsulationDataName.SelectedIndex = frm.CMB_InsulationDataName.FindStringExact("Beta Wrap")
-                                        frm.CMB_HeatTransferModel.SelectedIndex = frm.CMB_HeatTransferModel.AFTListGetIndex(2)
-                                        Shown = frm.CMB_NumInsulations.AFTListSelectedValue & ": " & frm.GRD_HeatTransfer.TextMatrix(3, 3) & ", " & frm.GRD_HeatTransfer.TextMatrix(3, 4)
+                                        Act(frm)
                                         frm.BTN_Cancel.PerformClick()
                                     End Sub)
         FORMWorkspace.WorkspacePipeIndex = 1
         OpenSpecWindow()
         Assert.Empty(Dialogs.Messages)
-        Assert.Equal("1: Beta Wrap, ", Shown)
     End Sub
-
 
 End Class

@@ -132,11 +132,7 @@ Public Class PrintTests
         Assert.NotNull(Run("pdfimages", "-png """ & Printed & """ """ & Picture & """"))
         Using Page As New Drawing.Bitmap(Picture & "-000.png")
             Assert.Equal(Graph.Size, Page.Size)
-            For x As Integer = 0 To Graph.Width - 1
-                For y As Integer = 0 To Graph.Height - 1
-                    If Graph.GetPixel(x, y).ToArgb() <> Page.GetPixel(x, y).ToArgb() Then Assert.Equal(Graph.GetPixel(x, y), Page.GetPixel(x, y))
-                Next
-            Next
+            AssertSamePixels(Graph, Page, Graph.Width, Graph.Height)
         End Using
     End Sub
 
@@ -169,9 +165,14 @@ Public Class PrintTests
                                            End Sub)
         Dim Setup As New PrintPageConfig With {.config = PrintPageConfigs(FORMMDI.PrimaryWindowActive).Clone}
         Setup.ShowDialog()
-        For x As Integer = 0 To Half.Width - 1
-            For y As Integer = 0 To Half.Height - 1
-                If Whole.GetPixel(x, y).ToArgb() <> Part.GetPixel(x, y).ToArgb() Then Assert.Equal(Whole.GetPixel(x, y), Part.GetPixel(x, y))
+        AssertSamePixels(Whole, Part, Half.Width, Half.Height)
+    End Sub
+
+    ' Each pixel of Actual in its Width x Height corner is that of Expected.
+    Private Shared Sub AssertSamePixels(ByVal Expected As Drawing.Bitmap, ByVal Actual As Drawing.Bitmap, ByVal Width As Integer, ByVal Height As Integer)
+        For x As Integer = 0 To Width - 1
+            For y As Integer = 0 To Height - 1
+                If Expected.GetPixel(x, y).ToArgb() <> Actual.GetPixel(x, y).ToArgb() Then Assert.Equal(Expected.GetPixel(x, y), Actual.GetPixel(x, y))
             Next
         Next
     End Sub

@@ -28,26 +28,23 @@ Public Class WorkspaceScenarioTests
     ' out: the merge stops with its message and the model keeps its own two junctions and pipe.
     <Fact>
     Public Sub MergeOfAFileWithoutPipesAddsNothing()
-        BuildTwoPressureModel()
-        Dim Sample As String = IO.Path.Combine(IO.Path.GetDirectoryName(GetType(MDI_Form).Assembly.Location), "Sample.aro")
-        Dim NoPipes As String = TempFile("NoPipes.aro")
-        IO.File.WriteAllText(NoPipes, IO.File.ReadAllText(Sample).Replace("[PIPES -- SCENARIO #1 -- Base Scenario]", ""))
-        Dialogs.AnswerFile(NoPipes)
-        FORMMDI.MNU_FileMerge()
-        Assert.Equal({"An unknown error occurred during the merge process. Merge not performed."}, Dialogs.Messages)
-        Assert.Equal(2, MaxJctIndex)
-        Assert.Equal(1, MaxPipeIndex)
+        MergeSampleWithoutAndKeepTheModel("[PIPES -- SCENARIO #1 -- Base Scenario]")
     End Sub
 
     ' File, Merge of the sample model with its scenario manager's heading taken out: the merge
     ' stops with its message before it reads a junction, and the model keeps its own.
     <Fact>
     Public Sub MergeOfAFileWithoutScenariosKeepsTheModel()
+        MergeSampleWithoutAndKeepTheModel("[SCENARIO MANAGER]")
+    End Sub
+
+    ' BuildTwoPressureModel, then File, Merge of the sample model with Heading taken out.
+    Private Shared Sub MergeSampleWithoutAndKeepTheModel(ByVal Heading As String)
         BuildTwoPressureModel()
         Dim Sample As String = IO.Path.Combine(IO.Path.GetDirectoryName(GetType(MDI_Form).Assembly.Location), "Sample.aro")
-        Dim NoScenarios As String = TempFile("NoScenarios.aro")
-        IO.File.WriteAllText(NoScenarios, IO.File.ReadAllText(Sample).Replace("[SCENARIO MANAGER]", ""))
-        Dialogs.AnswerFile(NoScenarios)
+        Dim Damaged As String = TempFile("Damaged.aro")
+        IO.File.WriteAllText(Damaged, IO.File.ReadAllText(Sample).Replace(Heading, ""))
+        Dialogs.AnswerFile(Damaged)
         FORMMDI.MNU_FileMerge()
         Assert.Equal({"An unknown error occurred during the merge process. Merge not performed."}, Dialogs.Messages)
         Assert.Equal(2, MaxJctIndex)
