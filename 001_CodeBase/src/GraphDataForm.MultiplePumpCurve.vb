@@ -182,6 +182,9 @@ Partial Friend Class GraphDataForm
             DummyJct(i).ThisIsATempObj = True
             DummyJct(i).CopyMeFrom(JctObj(VAL_JctIndex), 5)
         Next
+        ' From here on the pumps and valves are changed, so any error is shown and ErrorDetected
+        ' puts them back from the snapshots.
+        On Error GoTo ErrorDetected1
 
         PumpFlowUnits = cmb_PvSXUnits.Text
         PressureUnits = cmb_PvSYUnits.Text
@@ -759,6 +762,8 @@ Partial Friend Class GraphDataForm
 ' Same restore as the normal path, except junction arrays are rebuilt with
 ' SetupBasicInternalJctArrays.
 ErrorDetected:
+        ' An error in the restore itself is not trapped again, so it cannot loop back here.
+        On Error GoTo 0
 
         FormGraphCancel.DisplayStatus("", True)
 

@@ -120,6 +120,9 @@ Partial Friend Class GraphDataForm
                 CtlVlvJct(y).CopyMeFrom(JctObj(PumpJctNode), 5)
             End With
         Next
+        ' From here on the pump and valves are changed, so any error is shown and CleanUp puts
+        ' them back from the snapshots.
+        On Error GoTo ErrorHandler
 
         FlowUnits = cmb_PvSXUnits.Text
         TravelStr = cmb_PvSYUnits.Text
@@ -493,6 +496,8 @@ Partial Friend Class GraphDataForm
         Exit Function
 
 CleanUp:
+        ' An error in the restore itself is not trapped again, so it cannot loop back here.
+        On Error GoTo 0
         errormsg = "Please wait for data to be reset."
         FormGraphCancel.DisplayStatus("", True)
         JctObj(PumpJctNum).CopyMeFrom(TempPump, 5)
